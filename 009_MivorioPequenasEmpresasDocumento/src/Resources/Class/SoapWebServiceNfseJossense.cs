@@ -1,0 +1,82 @@
+using System;
+using System.IO;
+using System.Net;
+using System.Security.Cryptography.X509Certificates;
+using System.Xml;
+using System.Xml.XPath;
+using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Interface;
+using Mivorio.PequenasEmpresas.Utils;
+
+namespace Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Class {
+    public class SoapWebServiceNfseJossense : IWebService {
+        private readonly X509Certificate2 certificado;
+        private readonly string wsdl;
+
+        public SoapWebServiceNfseJossense(string wsdl, X509Certificate2 certificado) {
+            this.certificado = certificado;
+            this.wsdl = wsdl;
+        }
+
+        private string CallWebService(string action, string body) {
+            var result = "";
+            try {
+                XmlDocument soapEnvelopeXml = CreateSoapEnvelope(body);
+                HttpWebRequest webRequest = CreateWebRequest(action);
+                Stream stream = webRequest.GetRequestStream();
+                soapEnvelopeXml.Save(stream);
+
+                var response = webRequest.GetResponse() as HttpWebResponse;
+                result = new StreamReader(response.GetResponseStream()).ReadToEnd();
+                if (response.StatusCode == HttpStatusCode.OK) {
+                    result = result.ToXDocument().Root
+                                   .XPathSelectElement("Body".ToXPathElement())
+                                   .FirstNode
+                                   .ToString()
+                                   .Replace("&lt;", "<")
+                                   .Replace("&gt;", ">");
+                }
+                else {
+                    throw new Exception(result);
+                }
+            }
+            catch (WebException webExcp) {
+                if (webExcp.Response == null) {
+                    throw new Exception(webExcp.Message);
+                }
+
+                Stream stream = webExcp.Response.GetResponseStream();
+                var reader = new StreamReader(stream);
+                var responsetxt = reader.ReadToEnd();
+                throw new Exception(responsetxt);
+            }
+
+            return result;
+        }
+
+        private HttpWebRequest CreateWebRequest(string action) {
+            var webRequest = (HttpWebRequest) WebRequest.Create(wsdl);
+            webRequest.Headers.Add("SOAPAction", action);
+            webRequest.ContentType = "text/xml;charset=\"utf-8\"";
+            webRequest.ClientCertificates.Add(certificado);
+            webRequest.UserAgent = "Client Cert Sample";
+            webRequest.Accept = "text/xml";
+            webRequest.Method = "POST";
+            return webRequest;
+        }
+
+        private XmlDocument CreateSoapEnvelope(string body) {
+            return XmlUtils.GetXmlDocument(
+                "<SOAP-ENV:Envelope " +
+                "xmlns:SOAP-ENV=\"http://schemas.xmlsoap.org/soap/envelope/\" " +
+                "xmlns:xsi=\"http://www.w3.org/1999/XMLSchema-instance\" " +
+                "xmlns:xsd=\"http://www.w3.org/1999/XMLSchema\" " +
+                "xmlns:ns1=\"http://www.abrasf.org.br/nfse.xsd\"><SOAP-ENV:Body>" +
+                body + "</SOAP-ENV:Body></SOAP-ENV:Envelope>");
+        }
+
+        public T ExecuteMethod<T>(string methodName, params object[] parameters) {
+            object result = CallWebService(methodName, parameters[0].ToString());
+            return (T) result;
+        }
+    }
+}

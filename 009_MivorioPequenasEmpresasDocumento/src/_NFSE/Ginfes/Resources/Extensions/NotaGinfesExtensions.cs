@@ -1,0 +1,21 @@
+using System.Xml.Linq;
+
+namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Ginfes.Resources.Extensions
+{
+	public static class NotaGinfesExtensions
+	{
+		public static string AjustXmlResponse(this string xml)
+		{
+			var xmlResponse = XDocument.Parse(xml);
+			// Throws if the root holds a non-element node such as text or a comment.
+			foreach (XElement element in xmlResponse.Root.Nodes())
+
+			{
+				// A plain text replace, so every occurrence of the local name in the string,
+				// including inside values, gets the prefix.
+				xml = xml.Replace(element.Name.LocalName, "ns2:" + element.Name);
+			}
+			return xml;
+		}
+	}
+}

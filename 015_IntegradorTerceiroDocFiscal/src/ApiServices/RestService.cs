@@ -1,0 +1,95 @@
+using IntegradorTerceiroDocFiscal.DTos;
+using IntegradorTerceiroDocFiscal.Entidades.DTos.Certificado;
+using IntegradorTerceiroDocFiscal.Enums;
+using Newtonsoft.Json;
+using RestSharp;
+
+namespace IntegradorTerceiroDocFiscal.ApiServices
+{
+    /// <summary>
+    /// Synchronous wrapper. Each verb builds a request, executes it and maps the response through
+    /// TratarRetornoApi.
+    /// </summary>
+    public class RestService : RestServiceBase
+    {
+        private readonly RestClient _client;
+        private readonly string _apiKey;
+
+        public RestService(AmbienteEnum ambiente, string apiKey)
+        {
+            _apiKey = apiKey;
+            // The base address is fixed here, and every route passed to the verbs is relative to
+            // it.
+            _client = new RestClient("https://api.plugnotas.com.br/");
+        }
+
+        public RetornoDTo Post(string rota, object obj, string tipoConteudo = "application/json", byte[] arquivo = null)
+        {
+            var request = ConfigurarRequisicao(Method.POST, rota, obj, tipoConteudo, arquivo);
+            var response = _client.Execute(request);
+            return TratarRetornoApi(response);
+        }
+
+        public RetornoDTo Patch(string rota, object obj, string tipoConteudo = "application/json", byte[] arquivo = null)
+        {
+            var request = ConfigurarRequisicao(Method.PATCH, rota, obj, tipoConteudo, arquivo);
+            var response = _client.Execute(request);
+            return TratarRetornoApi(response);
+        }
+
+        public RetornoDTo Put(string rota, object obj, string tipoConteudo = "application/json", byte[] arquivo = null)
+        {
+            var request = ConfigurarRequisicao(Method.PUT, rota, obj, tipoConteudo, arquivo);
+            var response = _client.Execute(request);
+            return TratarRetornoApi(response);
+        }
+
+        /// <summary>
+        /// With retornarBytes true, a 200 answer carries RawBytes in Dados for binary content.
+        /// Other statuses ignore the flag.
+        /// </summary>
+        public RetornoDTo Get(string rota, object obj, string tipoConteudo = "application/json", byte[] arquivo = null, bool retornarBytes = false)
+        {
+            var request = ConfigurarRequisicao(Method.GET, rota, obj, tipoConteudo, arquivo);
+            var response = _client.Execute(request);
+            return TratarRetornoApi(response, retornarBytes);
+        }
+
+        public RetornoDTo Delete(string rota, object obj, string tipoConteudo = "application/json", byte[] arquivo = null)
+        {
+            var request = ConfigurarRequisicao(Method.DELETE, rota, obj, tipoConteudo, arquivo);
+            var response = _client.Execute(request);
+            return TratarRetornoApi(response);
+        }
+
+        private RestRequest ConfigurarRequisicao(Method metodo, string urlMetodo, object dados, string tipoConteudo, byte[] arquivo)
+        {
+            var request = new RestRequest
+            {
+                RequestFormat = DataFormat.Json,
+                Method = metodo,
+                Resource = urlMetodo
+            };
+
+            // Every request carries the API key in the x-api-key header.
+            request.AddHeader("x-api-key", _apiKey);
+            request.AddHeader("Content-Type", tipoConteudo);
+
+            // A JSON body is added only when no file is given. RestSharp takes a RequestBody
+            // parameter's name as its content type, so tipoConteudo goes in the name slot.
+            if (arquivo == null && dados != null)
+                request.AddParameter(tipoConteudo, JsonConvert.SerializeObject(dados), ParameterType.RequestBody);
+
+            if (arquivo != null)
+            {
+                // The file part is always named "arquivo" with the file name "Certificado.PFX",
+                // whatever is uploaded.
+                request.AddFile("arquivo", arquivo, "Certificado.PFX");
+                // Precondition: when a file is given, dados must be a CadastroCertificadoDTo. Any
+                // other type yields null from the as-cast and a NullReferenceException here.
+                request.AddParameter("senha", (dados as CadastroCertificadoDTo).senha);
+            }
+            return request;
+        }
+    }
+}

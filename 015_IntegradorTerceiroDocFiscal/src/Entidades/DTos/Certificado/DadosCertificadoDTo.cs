@@ -1,0 +1,10 @@
+namespace IntegradorTerceiroDocFiscal.Entidades.DTos.Certificado
+{
+    /// <summary>
+    /// Holds only the certificate id. With no attribute, it binds to "id" ignoring case.
+    /// </summary>
+    public class DadosCertificadoDTo
+    {
+        public string Id { get; set; }
+    }
+}

@@ -1,0 +1,58 @@
+using IntegradorTerceiroDocFiscal.DTos.Nfse;
+using IntegradorTerceiroDocFiscal.Entidades.DTos.Nfse;
+using System;
+
+namespace IntegradorTerceiroDocFiscal.Entidades.DTos.Empresa
+{
+    /// <summary>
+    /// Company record without attributes. Reading ignores case, so the mixed-case names below still
+    /// bind, but serializing writes them exactly as declared.
+    /// </summary>
+    public class ConsultaEmpresaRetornoDTo
+    {
+        public EnderecoDTo Endereco { get; set; }
+
+        public TelefoneDTo Telefone { get; set; }
+
+        public LogotipoDTo Logotipo { get; set; }
+
+        public NfseEmpresaDTo Nfse { get; set; }
+
+        public NfeDTo Nfe { get; set; }
+
+        public NfceDTo Nfce { get; set; }
+
+        public bool IncentivoFiscal { get; set; }
+
+        public bool IncentivadorCultural { get; set; }
+
+        public string Id { get; set; }
+
+        public string CpfCnpj { get; set; }
+
+        public string InscricaoEstadual { get; set; }
+
+        /// <summary>
+        /// Numeric here, while EmpresaDTo carries this field as a string.
+        /// </summary>
+        public long InscricaoMunicipal { get; set; }
+
+        public string RazaoSocial { get; set; }
+
+        public bool SimplesNacional { get; set; }
+
+        public long RegimeTributario { get; set; }
+
+        public long regimeTributarioEspecial { get; set; }
+
+        public string email { get; set; }
+
+        public string certificado { get; set; }
+
+        public DateTimeOffset createdAt { get; set; }
+
+        public DateTimeOffset updatedAt { get; set; }
+
+        public string nomeFantasia { get; set; }
+    }
+}

@@ -1,0 +1,7 @@
+namespace IntegradorTerceiroDocFiscal.Entidades.DTos.Empresa
+{
+    public class DadosEmpresaDTo
+    {
+        public string Cnpj { get; set; }
+    }
+}

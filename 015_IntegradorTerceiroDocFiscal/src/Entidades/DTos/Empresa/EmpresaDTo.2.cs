@@ -1,0 +1,61 @@
+using Newtonsoft.Json;
+
+namespace IntegradorTerceiroDocFiscal.Entidades.DTos.Empresa
+{
+    /// <summary>
+    /// Company registration body, serialized with the camelCase keys the service expects.
+    /// </summary>
+    public class EmpresaDTo
+    {
+        [JsonProperty("cpfCnpj")]
+        public string CpfCnpj { get; set; }
+
+        /// <summary>
+        /// Sent as a string, unlike the long in ConsultaEmpresaRetornoDTo.
+        /// </summary>
+        [JsonProperty("inscricaoMunicipal")]
+        public string InscricaoMunicipal { get; set; }
+
+        [JsonProperty("inscricaoEstadual")]
+        public string InscricaoEstadual { get; set; }
+
+        [JsonProperty("razaoSocial")]
+        public string RazaoSocial { get; set; }
+
+        [JsonProperty("nomeFantasia")]
+        public string NomeFantasia { get; set; }
+
+        [JsonProperty("certificado")]
+        public string Certificado { get; set; }
+
+        [JsonProperty("simplesNacional")]
+        public bool SimplesNacional { get; set; }
+
+        [JsonProperty("regimeTributario")]
+        public long RegimeTributario { get; set; }
+
+        [JsonProperty("incentivoFiscal")]
+        public bool IncentivoFiscal { get; set; }
+
+        [JsonProperty("incentivadorCultural")]
+        public bool IncentivadorCultural { get; set; }
+
+        [JsonProperty("regimeTributarioEspecial")]
+        public long RegimeTributarioEspecial { get; set; }
+
+        /// <summary>
+        /// Reuses the tomador address shape for the company address.
+        /// </summary>
+        [JsonProperty("endereco")]
+        public DTos.Tomador.EnderecoTomadorDTo Endereco { get; set; }
+
+        [JsonProperty("telefone")]
+        public IntegradorTerceiroDocFiscal.DTos.Nfse.TelefoneDTo Telefone { get; set; }
+
+        [JsonProperty("email")]
+        public string Email { get; set; }
+
+        [JsonProperty("nfse")]
+        public NfseEmpresaDTo Nfse { get; set; }
+    }
+}

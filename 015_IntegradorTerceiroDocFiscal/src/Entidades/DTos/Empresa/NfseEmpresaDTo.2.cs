@@ -1,0 +1,20 @@
+using IntegradorTerceiroDocFiscal.Entidades.DTos.Nfse;
+using Newtonsoft.Json;
+
+namespace IntegradorTerceiroDocFiscal.Entidades.DTos.Empresa
+{
+    /// <summary>
+    /// Company NFS-e settings; Ativo turns issuing on for the company.
+    /// </summary>
+    public class NfseEmpresaDTo
+    {
+        [JsonProperty("ativo")]
+        public bool Ativo { get; set; }
+
+        [JsonProperty("tipoContrato")]
+        public long TipoContrato { get; set; }
+
+        [JsonProperty("config")]
+        public NfseConfigDTo Config { get; set; }
+    }
+}

@@ -1,0 +1,19 @@
+using Newtonsoft.Json;
+
+namespace IntegradorTerceiroDocFiscal.Entidades.DTos.Empresa
+{
+    /// <summary>
+    /// RPS settings: batch, per-series numbering, and whether the service numbers them itself.
+    /// </summary>
+    public class RpsDTo
+    {
+        [JsonProperty("lote")]
+        public long Lote { get; set; }
+
+        [JsonProperty("numeracao")]
+        public RpsNumeracaoDTo[] Numeracao { get; set; }
+
+        [JsonProperty("numeracaoAutomatica")]
+        public bool NumeracaoAutomatica { get; set; }
+    }
+}

@@ -1,0 +1,19 @@
+using Newtonsoft.Json;
+
+namespace IntegradorTerceiroDocFiscal.Entidades.DTos.Empresa
+{
+    public class RpsDTo
+    {
+        [JsonProperty("lote")]
+        public long Lote { get; set; }
+
+        /// <summary>
+        /// An array of number and series pairs rather than a single counter.
+        /// </summary>
+        [JsonProperty("numeracao")]
+        public RpsNumeracaoDTo[] Numeracao { get; set; }
+
+        [JsonProperty("numeracaoAutomatica")]
+        public bool NumeracaoAutomatica { get; set; }
+    }
+}

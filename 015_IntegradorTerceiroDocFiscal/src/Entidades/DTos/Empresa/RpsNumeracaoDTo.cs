@@ -1,0 +1,16 @@
+using Newtonsoft.Json;
+
+namespace IntegradorTerceiroDocFiscal.Entidades.DTos.Empresa
+{
+    public class RpsNumeracaoDTo
+    {
+        [JsonProperty("numero")]
+        public long Numero { get; set; }
+
+        /// <summary>
+        /// Series is a string, so values with leading zeros or letters keep their form.
+        /// </summary>
+        [JsonProperty("serie")]
+        public string Serie { get; set; }
+    }
+}

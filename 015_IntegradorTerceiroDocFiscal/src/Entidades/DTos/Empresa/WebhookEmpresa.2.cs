@@ -1,0 +1,16 @@
+using IntegradorTerceiroDocFiscal.Entidades.DTos.Empresa;
+using System;
+
+namespace IntegradorTerceiroDocFiscal.Entidades.DTos.Empresa
+{
+    /// <summary>
+    /// Webhook target: URL, verb, query string and headers.
+    /// </summary>
+    public class WebhookEmpresa
+    {
+        public Uri Url { get; set; }
+        public string Method { get; set; }
+        public TextoConsulta queryString { get; set; }
+        public Headers Headers { get; set; }
+    }
+}

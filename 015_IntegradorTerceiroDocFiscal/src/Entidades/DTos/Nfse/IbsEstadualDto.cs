@@ -1,0 +1,16 @@
+using Newtonsoft.Json;
+
+namespace IntegradorTerceiroDocFiscal.Entidades.DTos.Nfse
+{
+    /// <summary>
+    /// Reduction and effective rate for the state IBS share.
+    /// </summary>
+    public class IbsEstadualDto
+    {
+        [JsonProperty("percentualReducao")]
+        public decimal PercentualReducao { get; set; }
+
+        [JsonProperty("aliquotaEfetiva")]
+        public decimal AliquotaEfetiva { get; set; }
+    }
+}

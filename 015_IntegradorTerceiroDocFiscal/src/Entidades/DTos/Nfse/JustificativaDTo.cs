@@ -1,0 +1,10 @@
+namespace IntegradorTerceiroDocFiscal.Entidades.DTos.Nfse
+{
+    /// <summary>
+    /// Justification text for a request.
+    /// </summary>
+    public class JustificativaDTo
+    {
+        public string Justificativa { get; set; }
+    }
+}

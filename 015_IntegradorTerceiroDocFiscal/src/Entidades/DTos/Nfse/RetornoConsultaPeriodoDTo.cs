@@ -1,0 +1,12 @@
+namespace IntegradorTerceiroDocFiscal.Entidades.DTos.Nfse
+{
+    /// <summary>
+    /// No attributes, so keys bind to the property names without regard to case.
+    /// </summary>
+    public class RetornoConsultaPeriodoDTo
+    {
+        public string HashProximaPagina { get; set; }
+
+        public NotaPeriodo[] Notas { get; set; }
+    }
+}

@@ -1,0 +1,12 @@
+namespace IntegradorTerceiroDocFiscal.Entidades.DTos.Nfse
+{
+    /// <summary>
+    /// No attributes, so "message" and "data" bind by property name, ignoring case.
+    /// </summary>
+    public class RetornoEmailDTo
+    {
+        public string Message { get; set; }
+
+        public DadosEmailDTo Data { get; set; }
+    }
+}

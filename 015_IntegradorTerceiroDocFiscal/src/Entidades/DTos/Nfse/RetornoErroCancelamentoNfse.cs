@@ -1,0 +1,17 @@
+using Newtonsoft.Json;
+
+namespace IntegradorTerceiroDocFiscal.Entidades.DTos.Nfse
+{
+    public class RetornoErroCancelamentoNfse
+    {
+        [JsonProperty("mensagem")]
+        public string Mensagem { get; set; }
+
+        /// <summary>
+        /// Typed as object, so Newtonsoft leaves it as a JObject, JArray or primitive, and callers
+        /// must inspect it.
+        /// </summary>
+        [JsonProperty("data")]
+        public object Data { get; set; }
+    }
+}

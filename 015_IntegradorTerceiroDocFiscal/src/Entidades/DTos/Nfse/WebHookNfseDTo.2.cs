@@ -1,0 +1,17 @@
+using Newtonsoft.Json;
+using System;
+
+namespace IntegradorTerceiroDocFiscal.Entidades.DTos.Nfse
+{
+    /// <summary>
+    /// One webhook delivery record for an invoice.
+    /// </summary>
+    public class WebHookNfseDTo
+    {
+        [JsonProperty("date")]
+        public DateTimeOffset Date { get; set; }
+
+        [JsonProperty("protocol")]
+        public string Protocol { get; set; }
+    }
+}

@@ -1,0 +1,10 @@
+namespace IntegradorTerceiroDocFiscal.Enums
+{
+    public enum TerceiroEnum
+    {
+        /// <summary>
+        /// The only provider defined, so it holds value 0.
+        /// </summary>
+        TecnoSpeed
+    }
+}

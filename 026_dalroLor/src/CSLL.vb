@@ -1,0 +1,12 @@
+''' <summary>
+''' Always returns 0 and never passes the item to Proximo.
+''' </summary>
+Public Class CSLL
+    Implements Imposto.[Interface].IImposto
+
+    Public Overridable Function ObterImposto(ItemPedido As Imposto.[Interface].IPedido) As Double Implements Imposto.[Interface].IImposto.ObterImposto
+        Return 0.0
+    End Function
+
+    Public Property Proximo As Imposto.[Interface].IImposto Implements Imposto.[Interface].IImposto.Proximo
+End Class

@@ -1,0 +1,50 @@
+Partial Class DeclaracaoImportacaoView
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lblUsuario As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents edDataAtualizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lblDataAtualizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents edUsuarioAtualizou As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lblUsuarioAtualizou As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents edUsuarioCadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents cmbViaTransporte As System.Windows.Forms.ComboBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents txtMoeda As System.Windows.Forms.TextBox
+    Friend WithEvents txtAdquirente As System.Windows.Forms.TextBox
+    Friend WithEvents Label442 As System.Windows.Forms.Label
+    Friend WithEvents txtCodigo As System.Windows.Forms.TextBox
+    Friend WithEvents Label44 As System.Windows.Forms.Label
+    Friend WithEvents txtValorAfrmm As System.Windows.Forms.TextBox
+    Friend WithEvents lblStatus As System.Windows.Forms.Label
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents txtStatus As System.Windows.Forms.TextBox
+    Friend WithEvents txtUfDesembaraco As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents btnUfDesembaraco As System.Windows.Forms.Button
+    Friend WithEvents lblUfDesembaraco As System.Windows.Forms.Label
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents txtNumeroDI As System.Windows.Forms.TextBox
+    Friend WithEvents lblDataCadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents btnAdicoes As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents separador3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents lblFilial As System.Windows.Forms.Label
+    Friend WithEvents btnFilial As System.Windows.Forms.Button
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents txtFilial As System.Windows.Forms.TextBox
+    Friend WithEvents btnCancelar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents lblFornecedor As System.Windows.Forms.Label
+    Friend WithEvents btnInformacao As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnDetalhamento As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents btnSalvar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents stb_Usuarios As System.Windows.Forms.StatusStrip
+    Friend WithEvents edDataCadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents separador2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents txtDataRegistro As System.Windows.Forms.TextBox
+    Friend WithEvents txtDataDesembaraco As System.Windows.Forms.TextBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents txtLocalDesembaraco As System.Windows.Forms.TextBox
+    Friend WithEvents btnNovo As System.Windows.Forms.ToolStripButton
+End Class

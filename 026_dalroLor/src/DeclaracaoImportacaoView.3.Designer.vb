@@ -1,0 +1,51 @@
+Partial Class DeclaracaoImportacaoView
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnEditar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnExcluir As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnPesquisar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents btnImprimir As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnFornecedor As System.Windows.Forms.Button
+    Friend WithEvents menu As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnGerarNota As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnCopiar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents txtFornecedor As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents lblCodigo As System.Windows.Forms.Label
+    Friend WithEvents cmbFormaImportacao As System.Windows.Forms.ComboBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents lblMoeda As System.Windows.Forms.Label
+    Friend WithEvents lblAdquirente As System.Windows.Forms.Label
+    Friend WithEvents btnAdquirente As System.Windows.Forms.Button
+    Friend WithEvents btnItensAdicoes As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PréVisualizarNFeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PréVisualizarDIToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnVisualiza As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents btnVisualizarDI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OnBtnVisualizarNFe As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnImportarDI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lblTransportador As System.Windows.Forms.Label
+    Friend WithEvents btnTransportador As Button
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents txtTransportador As TextBox
+    Friend WithEvents label As System.Windows.Forms.Label
+    Friend WithEvents txtValorFrete As TextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents txtValorSeguro As TextBox
+    Friend WithEvents btnStatus As Button
+    Friend WithEvents btnMoeda As Button
+    Friend WithEvents txtPesoLiquido As TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents txtPesoBruto As TextBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents txtTaxas As TextBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents txtInformacaoComplementar As TextBox
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents lbValorSiscomex As System.Windows.Forms.Label
+End Class

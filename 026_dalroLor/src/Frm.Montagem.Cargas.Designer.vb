@@ -1,0 +1,51 @@
+Partial Class frm_Montagem_Cargas
+  Inherits System.Windows.Forms.Form
+
+  Friend WithEvents txt_DtEmissao_Final As System.Windows.Forms.TextBox
+  Friend WithEvents Label12 As System.Windows.Forms.Label
+  Friend WithEvents Label8 As System.Windows.Forms.Label
+  Friend WithEvents Label19 As System.Windows.Forms.Label
+  Friend WithEvents txt_Responsavel As System.Windows.Forms.TextBox
+  Friend WithEvents btn_Responsavel As System.Windows.Forms.Button
+  Friend WithEvents lbl_Responsavel As System.Windows.Forms.Label
+  Friend WithEvents txt_Veiculo As System.Windows.Forms.TextBox
+  Friend WithEvents Label45 As System.Windows.Forms.Label
+  Friend WithEvents btn_Veiculo As System.Windows.Forms.Button
+  Friend WithEvents lbl_Veiculo As System.Windows.Forms.Label
+  Friend WithEvents btn_Finalizar As System.Windows.Forms.ToolStripButton
+  Friend WithEvents btn_CancelaNF As System.Windows.Forms.ToolStripButton
+  Friend WithEvents Label9 As System.Windows.Forms.Label
+  Friend WithEvents btn_Status As System.Windows.Forms.Button
+  Friend WithEvents lbl_Status As System.Windows.Forms.Label
+  Friend WithEvents txt_Status As System.Windows.Forms.TextBox
+  Friend WithEvents CD_MATERIAL As System.Windows.Forms.DataGridViewTextBoxColumn
+  Friend WithEvents CD_IDENTIFICACAO As System.Windows.Forms.DataGridViewTextBoxColumn
+  Friend WithEvents DS_MATERIAL As System.Windows.Forms.DataGridViewTextBoxColumn
+  Friend WithEvents NR_QUANTIDADE As System.Windows.Forms.DataGridViewTextBoxColumn
+  Friend WithEvents VL_UNITARIO As System.Windows.Forms.DataGridViewTextBoxColumn
+  Friend WithEvents VL_DESCONTO As System.Windows.Forms.DataGridViewTextBoxColumn
+  Friend WithEvents VL_TOTAL As System.Windows.Forms.DataGridViewTextBoxColumn
+  Friend WithEvents VL_LIQUIDO As System.Windows.Forms.DataGridViewTextBoxColumn
+  Friend WithEvents X_ENTREGUE As System.Windows.Forms.DataGridViewTextBoxColumn
+  Friend WithEvents btn_Imprimir As System.Windows.Forms.ToolStripDropDownButton
+  Friend WithEvents btn_Imprimir_Todas As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents btn_Imprimir_Rota_Selecionada As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents btn_Imprimir_Selecionada_Somente_NF As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents btn_Imprimir_Selecionada_Somente_Produtos As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents btn_Imprimir_Selecionada_Somente_Produtos_Agrupado As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents lkb_Rota As System.Windows.Forms.LinkLabel
+  Friend WithEvents btn_Gerar_Manifesto_de_Carga As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents Label11 As Label
+  Friend WithEvents btnSituacao As Button
+  Friend WithEvents lbl_Situacao As Label
+  Friend WithEvents txtSituacao As TextBox
+  Friend WithEvents txtDtCarregamentoFinal As TextBox
+  Friend WithEvents Label3 As Label
+  Friend WithEvents txtDtCarregamentoInicio As TextBox
+  Friend WithEvents Label10 As Label
+  Friend WithEvents CD_CARGA As DataGridViewTextBoxColumn
+  Friend WithEvents DT_EMISSAO As DataGridViewTextBoxColumn
+  Friend WithEvents CD_ROTA As DataGridViewTextBoxColumn
+  Friend WithEvents DS_ROTA As DataGridViewTextBoxColumn
+  Friend WithEvents DS_STATUS As DataGridViewTextBoxColumn
+End Class

@@ -1,0 +1,57 @@
+Partial Class FrmClientesRapido
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents pnl_Principal As Panel
+    Friend WithEvents pnlNumeroDocumentoViajante As Panel
+    Friend WithEvents txtNumeroDocumentoViajante As TextBox
+    Friend WithEvents Label4 As Label
+    Friend WithEvents panel_DtNascimento As Panel
+    Friend WithEvents txtDtNascimento As TextBox
+    Friend WithEvents panel_Bairro As Panel
+    Friend WithEvents txtBairro As TextBox
+    Friend WithEvents Label12 As Label
+    Friend WithEvents pnael_Numero As Panel
+    Friend WithEvents txtNumero As TextBox
+    Friend WithEvents Label16 As Label
+    Friend WithEvents panel_Endereco As Panel
+    Friend WithEvents txtEndereco As TextBox
+    Friend WithEvents Label17 As Label
+    Friend WithEvents panel_Cidade As Panel
+    Friend WithEvents txtCidade As TextBox
+    Friend WithEvents lblCidade As Label
+    Friend WithEvents btnCidade As Button
+    Friend WithEvents Label35 As Label
+    Friend WithEvents pnlCep As Panel
+    Friend WithEvents txtCEP As TextBox
+    Friend WithEvents Label10 As Label
+    Friend WithEvents pnl_Cabecalho As Panel
+    Friend WithEvents stb_Usuarios As System.Windows.Forms.StatusStrip
+    Friend WithEvents ed_DtCadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_DtCadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Cadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_Usuario As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_DtAtualizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_DtAtualizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Atualizou As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_UsuarioAt As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents txtNrCpfCnpj As TextBox
+    Friend WithEvents Label7 As Label
+    Friend WithEvents txtFantasia As TextBox
+    Friend WithEvents Label6 As Label
+    Friend WithEvents txtEntidade As TextBox
+    Friend WithEvents Label3 As Label
+    Friend WithEvents lblCod As Label
+    Friend WithEvents Label1 As Label
+    Friend WithEvents txtCodigo As TextBox
+    Friend WithEvents barMenu As ToolStrip
+    Friend WithEvents btnNovo As ToolStripButton
+    Friend WithEvents btnEditar As ToolStripButton
+    Friend WithEvents btnExcluir As ToolStripButton
+    Friend WithEvents separador1 As ToolStripSeparator
+    Friend WithEvents btnPesquisar As ToolStripButton
+    Friend WithEvents btnSalvar As ToolStripButton
+    Friend WithEvents btnCancelar As ToolStripButton
+    Friend WithEvents separador3 As ToolStripSeparator
+    Friend WithEvents btnAjuda As ToolStripButton
+    Friend WithEvents btnInformacao As ToolStripButton
+End Class

@@ -1,0 +1,49 @@
+Partial Class FrmEmpresaIntegracaoConfiguracao
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents PnlDados As System.Windows.Forms.Panel
+    Friend WithEvents gbxGerais As System.Windows.Forms.GroupBox
+    Friend WithEvents gbxDuplicatasFiscais As System.Windows.Forms.GroupBox
+    Friend WithEvents gbxTributos As System.Windows.Forms.GroupBox
+    Friend WithEvents gbxEstaduais As System.Windows.Forms.GroupBox
+    Friend WithEvents gbxFederais As System.Windows.Forms.GroupBox
+    Friend WithEvents txtFederaisCarteiraPadrao As System.Windows.Forms.TextBox
+    Friend WithEvents lbFederaisCarteiraPadrao As System.Windows.Forms.Label
+    Friend WithEvents btnFederaisCarteiraPadrao As System.Windows.Forms.Button
+    Friend WithEvents lblFederaisCarteiraPadrao As System.Windows.Forms.Label
+    Friend WithEvents txtFederaisFormaPagamentoPadrao As System.Windows.Forms.TextBox
+    Friend WithEvents lbFederaisFormaPagamentoPadrao As System.Windows.Forms.Label
+    Friend WithEvents btnFederaisFormaPagamentoPadrao As System.Windows.Forms.Button
+    Friend WithEvents lblFederaisFormaPagamentoPadrao As System.Windows.Forms.Label
+    Friend WithEvents txtFederaisEntidadePadrao As System.Windows.Forms.TextBox
+    Friend WithEvents lbFederaisEntidadePadrao As System.Windows.Forms.Label
+    Friend WithEvents btnFederaisEntidadePadrao As System.Windows.Forms.Button
+    Friend WithEvents lblFederaisEntidadePadrao As System.Windows.Forms.Label
+    Friend WithEvents gbxFgts As System.Windows.Forms.GroupBox
+    Friend WithEvents gbxGps As System.Windows.Forms.GroupBox
+    Friend WithEvents gbxFolhaPagamento As System.Windows.Forms.GroupBox
+    Friend WithEvents gbxContasReceber As System.Windows.Forms.GroupBox
+    Friend WithEvents gbxContasPagar As System.Windows.Forms.GroupBox
+    Friend WithEvents cmbImportarDuplicatasFiscais As System.Windows.Forms.ComboBox
+    Friend WithEvents lbTipoMovimentacao As System.Windows.Forms.Label
+    Friend WithEvents txtContaReceberCarteiraPadrao As System.Windows.Forms.TextBox
+    Friend WithEvents lbContaReceberCarteiraPadrao As System.Windows.Forms.Label
+    Friend WithEvents btnContaReceberCarteiraPadrao As System.Windows.Forms.Button
+    Friend WithEvents lblContaReceberCarteiraPadrao As System.Windows.Forms.Label
+    Friend WithEvents txtContaReceberFormaPagamentoPadrao As System.Windows.Forms.TextBox
+    Friend WithEvents lbContaReceberFormaPagamentoPadrao As System.Windows.Forms.Label
+    Friend WithEvents btnContaReceberFormaPagamentoPadrao As System.Windows.Forms.Button
+    Friend WithEvents lblContaReceberFormaPagamentoPadrao As System.Windows.Forms.Label
+    Friend WithEvents txtContaPagarCarteiraPadrao As System.Windows.Forms.TextBox
+    Friend WithEvents lbContaPagarCarteiraPadrao As System.Windows.Forms.Label
+    Friend WithEvents btnContaPagarCarteiraPadrao As System.Windows.Forms.Button
+    Friend WithEvents lblContaPagarCarteiraPadrao As System.Windows.Forms.Label
+    Friend WithEvents txtContaPagarFormaPagamentoPadrao As System.Windows.Forms.TextBox
+    Friend WithEvents lbContaPagarFormaPagamentoPadrao As System.Windows.Forms.Label
+    Friend WithEvents btnContaPagarFormaPagamentoPadrao As System.Windows.Forms.Button
+    Friend WithEvents lblContaPagarFormaPagamentoPadrao As System.Windows.Forms.Label
+    Friend WithEvents txtFolhaPagamentoCarteiraPadrao As System.Windows.Forms.TextBox
+    Friend WithEvents lbFolhaPagamentoCarteiraPadrao As System.Windows.Forms.Label
+    Friend WithEvents btnFolhaPagamentoCarteiraPadrao As System.Windows.Forms.Button
+    Friend WithEvents lblFolhaPagamentoCarteiraPadrao As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,57 @@
+Partial Class frm_Importar_NFCe
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents bar_Menu As System.Windows.Forms.ToolStrip
+    Friend WithEvents btn_Executar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Importar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Ajuda As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Informacao As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Sair As System.Windows.Forms.ToolStripButton
+    Friend WithEvents pnlDadosImportacao As System.Windows.Forms.Panel
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents lab_DtInicial As System.Windows.Forms.Label
+    Friend WithEvents lab_DtFinal As System.Windows.Forms.Label
+    Friend WithEvents txt_dataInicialZen As System.Windows.Forms.TextBox
+    Friend WithEvents txt_dataFinalZen As System.Windows.Forms.TextBox
+    Friend WithEvents LblTimerZen As System.Windows.Forms.Label
+    Friend WithEvents btnConsultaNfceZen As System.Windows.Forms.Button
+    Friend WithEvents btnDiretorio As System.Windows.Forms.Button
+    Friend WithEvents btnArquivo As System.Windows.Forms.Button
+    Friend WithEvents txtCaminhoArquivoDiretorio As System.Windows.Forms.TextBox
+    Friend WithEvents labelCaminhoArquivoDiretorio As System.Windows.Forms.Label
+    Friend WithEvents grbDadosImportacaoNfce As System.Windows.Forms.GroupBox
+    Private WithEvents dgvNfce As System.Windows.Forms.DataGridView
+    Private WithEvents timerPesquisaZen As System.Windows.Forms.Timer
+    Friend WithEvents dgvProdutosNfce As System.Windows.Forms.DataGridView
+    Friend WithEvents txt_TipoDoc As System.Windows.Forms.TextBox
+    Friend WithEvents txt_CME As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents btn_CME As System.Windows.Forms.Button
+    Friend WithEvents lbl_CME As System.Windows.Forms.Label
+    Friend WithEvents lbl_FrPagto As System.Windows.Forms.Label
+    Friend WithEvents btn_FrPagto As System.Windows.Forms.Button
+    Friend WithEvents txt_FrPagto As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Carteira As System.Windows.Forms.Label
+    Friend WithEvents btn_Carteira As System.Windows.Forms.Button
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents txt_Carteira As System.Windows.Forms.TextBox
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents lbl_TipoDoc As System.Windows.Forms.Label
+    Friend WithEvents btn_TipoDoc As System.Windows.Forms.Button
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents gb_Importar_Produtos As System.Windows.Forms.GroupBox
+    Friend WithEvents txt_Grade_Tributaria As System.Windows.Forms.TextBox
+    Friend WithEvents Label69 As System.Windows.Forms.Label
+    Friend WithEvents btn_Grade_Tributaria As System.Windows.Forms.Button
+    Friend WithEvents lbl_Grade_Tributaria As System.Windows.Forms.Label
+    Friend WithEvents txt_CME_DUF As System.Windows.Forms.TextBox
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents btn_CME_FUF As System.Windows.Forms.Button
+    Friend WithEvents lbl_CME_DUF As System.Windows.Forms.Label
+    Friend WithEvents txt_CME_FUF As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents btn_CME_DUF As System.Windows.Forms.Button
+    Friend WithEvents lbl_CME_FUF As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,27 @@
+Namespace NfeInutilizacao4
+    
+<System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.8.3752.0"),  _
+ System.Diagnostics.DebuggerStepThroughAttribute(),  _
+ System.ComponentModel.DesignerCategoryAttribute("code")>  _
+Public Class nfeInutilizacaoNFCompletedEventArgs
+    Inherits System.ComponentModel.AsyncCompletedEventArgs
+    
+    Private results() As Object
+    
+    Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+        MyBase.New(exception, cancelled, userState)
+        Me.results = results
+    End Sub
+    
+    '''<remarks/>
+    Public ReadOnly Property Result() As System.Xml.XmlNode
+        Get
+            ' Checked first: a failed or cancelled call throws here rather than yielding a reply,
+            ' so results(0) is read only after a successful call.
+            Me.RaiseExceptionIfNecessary
+            Return CType(Me.results(0),System.Xml.XmlNode)
+        End Get
+    End Property
+End Class
+
+End Namespace

@@ -1,0 +1,54 @@
+Partial Class frmAcertoFinanceiroChequesRecebidos
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Entidade As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents txt_Entidade As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Filial As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents txt_Filial As System.Windows.Forms.TextBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents txt_OBS As System.Windows.Forms.TextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents txt_Emissor As System.Windows.Forms.TextBox
+    Friend WithEvents txt_DtLancamento As TextBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents txt_Documento As System.Windows.Forms.TextBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents txt_VlCheque As System.Windows.Forms.TextBox
+    Friend WithEvents txt_DtBomPara As System.Windows.Forms.TextBox
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents lbl_ValorExtenso As System.Windows.Forms.Label
+    Friend WithEvents lbl_Bacen As System.Windows.Forms.Label
+    Friend WithEvents btn_Bacen As System.Windows.Forms.Button
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents txt_Bacen As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Praca As System.Windows.Forms.Label
+    Friend WithEvents btn_Praca As System.Windows.Forms.Button
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents txt_Praca As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Vendedor As System.Windows.Forms.Label
+    Friend WithEvents btn_Vendedor As System.Windows.Forms.Button
+    Friend WithEvents Label44 As System.Windows.Forms.Label
+    Friend WithEvents txt_Vendedor As System.Windows.Forms.TextBox
+    Friend WithEvents stb_Usuarios As System.Windows.Forms.StatusStrip
+    Friend WithEvents ed_DtCadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_DtCadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Cadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_Usuario As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_DtAtualizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_DtAtualizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Atualizou As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_UsuarioAt As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents txt_Codigo As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Cod As System.Windows.Forms.Label
+    Friend WithEvents Label5 As Label
+    Friend WithEvents cmb_Movimenta_Credito As ComboBox
+    Friend WithEvents Label25 As Label
+    Friend WithEvents txt_NrConta_DV As TextBox
+    Friend WithEvents Label24 As Label
+    Friend WithEvents txt_NrConta As TextBox
+    Friend WithEvents Label23 As Label
+End Class

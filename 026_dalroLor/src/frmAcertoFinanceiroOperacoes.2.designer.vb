@@ -1,0 +1,49 @@
+Partial Class frmAcertoFinanceiroOperacoes
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents pnlDados As System.Windows.Forms.Panel
+    Friend WithEvents txtEmpresa As System.Windows.Forms.TextBox
+    Friend WithEvents lbkDescricaoPais As System.Windows.Forms.Label
+    Friend WithEvents txtDescricao As System.Windows.Forms.TextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents lblEmpresa As System.Windows.Forms.Label
+    Friend WithEvents txtCodigo As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents cmbTipoOperacao As System.Windows.Forms.ComboBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents cmbAtivo As System.Windows.Forms.ComboBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents txtContaCorrente As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents btnContaCorrente As System.Windows.Forms.Button
+    Friend WithEvents lblContaCorrente As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents txtContaContabil As System.Windows.Forms.TextBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents btnContaContabil As System.Windows.Forms.Button
+    Friend WithEvents lblContaContabil As System.Windows.Forms.Label
+    Friend WithEvents txtMoeda As System.Windows.Forms.TextBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents btnMoeda As System.Windows.Forms.Button
+    Friend WithEvents lblMoeda As System.Windows.Forms.Label
+    Friend WithEvents txtTabelaContabil As System.Windows.Forms.TextBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents btnTabelaContabil As System.Windows.Forms.Button
+    Friend WithEvents lblTabelaContabil As System.Windows.Forms.Label
+    Friend WithEvents txtHistoricoContabil As System.Windows.Forms.TextBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents btnHistoricoContabil As System.Windows.Forms.Button
+    Friend WithEvents lblHistoricoContabil As System.Windows.Forms.Label
+    Friend WithEvents txtLimiteTroco As System.Windows.Forms.TextBox
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents txtFiliaisPermitidas As System.Windows.Forms.TextBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents btnFiliaisPermitidas As System.Windows.Forms.Button
+    Friend WithEvents txtRestringirSituacaoTitulo As System.Windows.Forms.TextBox
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents btnRestringirSituacaoTitulo As System.Windows.Forms.Button
+    Friend WithEvents bar_Menu As System.Windows.Forms.ToolStrip
+    Friend WithEvents btnNovo As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnEditar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnExcluir As System.Windows.Forms.ToolStripButton
+End Class

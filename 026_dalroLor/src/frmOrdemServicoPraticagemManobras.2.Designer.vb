@@ -1,0 +1,53 @@
+Partial Class frmOrdemServicoPraticagemManobras
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents bar_Menu As System.Windows.Forms.ToolStrip
+    Friend WithEvents btnNovo As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnEditar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnExcluir As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnSalvar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnCancelar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnAjuda As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnInformacao As ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+    Friend WithEvents btnDetalhamento As ToolStripDropDownButton
+    Friend WithEvents btnDetalhamentoPraticos As ToolStripMenuItem
+    Friend WithEvents separador4 As ToolStripSeparator
+    Friend WithEvents gpxCabecalho As GroupBox
+    Friend WithEvents lblLancha As Label
+    Friend WithEvents Label6 As Label
+    Friend WithEvents txtCliente As TextBox
+    Friend WithEvents Label7 As Label
+    Friend WithEvents txtLancamento As TextBox
+    Friend WithEvents dgvDetalhamento As DataGridView
+    Friend WithEvents btnDetalhamentoPraticantes As ToolStripMenuItem
+    Friend WithEvents btnDetalhamentoRebocadores As ToolStripMenuItem
+    Friend WithEvents btnNavio As Button
+    Friend WithEvents txtNavio As TextBox
+    Friend WithEvents lbkDescricaoNavio As Label
+    Friend WithEvents lblNavio As Label
+    Friend WithEvents lblTipoNavio As Label
+    Friend WithEvents txtItem As TextBox
+    Friend WithEvents Label1 As Label
+    Friend WithEvents btnTabelaPreco As Button
+    Friend WithEvents txtTabelaPreco As TextBox
+    Friend WithEvents lbkDescricaoTabelaPreco As Label
+    Friend WithEvents lblTabelaPreco As Label
+    Friend WithEvents lblBandeira As Label
+    Friend WithEvents btnArmador As Button
+    Friend WithEvents txtArmador As TextBox
+    Friend WithEvents lbkDescricaoArmador As Label
+    Friend WithEvents lblArmador As Label
+    Friend WithEvents btnServico As Button
+    Friend WithEvents lbkDescricaoServico As Label
+    Friend WithEvents lblServico As Label
+    Friend WithEvents Label9 As Label
+    Friend WithEvents txtQuantidade As TextBox
+    Friend WithEvents Label10 As Label
+    Friend WithEvents txtValorUnitario As TextBox
+    Friend WithEvents Label15 As Label
+    Friend WithEvents txtValorTotal As TextBox
+    Friend WithEvents Label16 As Label
+End Class

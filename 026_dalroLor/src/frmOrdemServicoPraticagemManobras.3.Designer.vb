@@ -1,0 +1,55 @@
+Partial Class frmOrdemServicoPraticagemManobras
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtValorDesconto As System.Windows.Forms.TextBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents txtPorcentagemDesconto As System.Windows.Forms.TextBox
+    Friend WithEvents labelDataRecebimento As System.Windows.Forms.Label
+    Private WithEvents txtDataInicio As System.Windows.Forms.TextBox
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Private WithEvents txtHoraInicio As System.Windows.Forms.TextBox
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Private WithEvents txtDataFim As System.Windows.Forms.TextBox
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Private WithEvents txtHoraFim As System.Windows.Forms.TextBox
+    Friend WithEvents btnBerco As System.Windows.Forms.Button
+    Friend WithEvents txtBerco As System.Windows.Forms.TextBox
+    Friend WithEvents lbkDescricaoBerco As System.Windows.Forms.Label
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents txtCaladoFW As System.Windows.Forms.TextBox
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents txtCaladoAFT As System.Windows.Forms.TextBox
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents lblBerco As System.Windows.Forms.Label
+    Friend WithEvents lblUnidade As System.Windows.Forms.Label
+    Friend WithEvents txtServico As System.Windows.Forms.TextBox
+    Friend WithEvents lblLOA As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents lblGRT As System.Windows.Forms.Label
+    Friend WithEvents pnlItens As System.Windows.Forms.Panel
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents lblCodigoTipoNavio As System.Windows.Forms.Label
+    Friend WithEvents lblCodigoBandeira As System.Windows.Forms.Label
+    Friend WithEvents gpxTotais As System.Windows.Forms.GroupBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents txtTotalServicos As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents txtQuantidadeItens As System.Windows.Forms.TextBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents txtTotalDescontos As System.Windows.Forms.TextBox
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents txtValorTotalLiquido As System.Windows.Forms.TextBox
+    Friend WithEvents CD_ITEM As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_MATERIAL As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_MATERIAL As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_QUANTIDADE As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_UNITARIO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_DESCONTO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_TOTAL As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_LIQUIDO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents txtObservacoes As System.Windows.Forms.TextBox
+    Friend WithEvents btnConfigurarColunasGrid As ToolStripButton
+    Friend WithEvents btn_Historico_Alteracoes As ToolStripButton
+End Class

@@ -1,0 +1,56 @@
+Partial Class frmProjecaoCustosReceitas
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents bar_Menu As System.Windows.Forms.ToolStrip
+    Friend WithEvents btn_Novo As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Editar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Excluir As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Excluir_Multiplo As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Pesquisar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Imprimir As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Salvar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Cancelar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Ajuda As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Informacao As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Sair As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Loading As MRG.Controls.UI.LoadingCircleToolStripMenuItem
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents edVlTotal As System.Windows.Forms.TextBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents lblID As System.Windows.Forms.Label
+    Friend WithEvents edLancamento As System.Windows.Forms.TextBox
+    Friend WithEvents lbkEntidade As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents edEntidade As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents pnl_Principal As System.Windows.Forms.Panel
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents txtOBS As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Panel8 As System.Windows.Forms.Panel
+    Friend WithEvents txtNrPercentual As System.Windows.Forms.TextBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Panel16 As System.Windows.Forms.Panel
+    Friend WithEvents lbkColaborador As System.Windows.Forms.LinkLabel
+    Friend WithEvents txtColaborador As System.Windows.Forms.TextBox
+    Friend WithEvents btnColaborador As System.Windows.Forms.Button
+    Friend WithEvents Panel17 As System.Windows.Forms.Panel
+    Friend WithEvents txtObra As System.Windows.Forms.TextBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents lblObra As System.Windows.Forms.Label
+    Friend WithEvents btnObra As System.Windows.Forms.Button
+    Friend WithEvents Panel18 As System.Windows.Forms.Panel
+    Friend WithEvents txtVeiculo As System.Windows.Forms.TextBox
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents btnVeiculo As System.Windows.Forms.Button
+    Friend WithEvents lblVeiculo As System.Windows.Forms.Label
+    Friend WithEvents Panel19 As System.Windows.Forms.Panel
+    Friend WithEvents LinkLabel2 As System.Windows.Forms.LinkLabel
+    Friend WithEvents txtCentroCusto As System.Windows.Forms.TextBox
+    Friend WithEvents lblCentroCusto As System.Windows.Forms.Label
+    Friend WithEvents btnCentroDeCusto As System.Windows.Forms.Button
+End Class

@@ -1,0 +1,57 @@
+Partial Class frm_Busca_Orcamentos_Pendentes
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents CD_ORCAMENTO_SERVICO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_SERVICO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_SERVICO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_UNIDADE_SERVICO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_QUANTIDADE_SERVICO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_UNITARIO_SERVICO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_TOTAL_SERVICO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents txt_VlFinal As System.Windows.Forms.TextBox
+    Friend WithEvents txt_VlInicial As System.Windows.Forms.TextBox
+    Friend WithEvents txt_DtEmissao_Inicial As System.Windows.Forms.TextBox
+    Friend WithEvents txt_DtEmissao_Final As System.Windows.Forms.TextBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents txt_Status_Situacao As System.Windows.Forms.TextBox
+    Friend WithEvents lab_Status_Situacao As System.Windows.Forms.Label
+    Friend WithEvents lbl_Status_Situacao As System.Windows.Forms.Label
+    Friend WithEvents btn_Status_Situacao As System.Windows.Forms.Button
+    Friend WithEvents lab_Status As System.Windows.Forms.Label
+    Friend WithEvents btn_Status As System.Windows.Forms.Button
+    Friend WithEvents lbl_Status As System.Windows.Forms.Label
+    Friend WithEvents txt_Status As System.Windows.Forms.TextBox
+    Friend WithEvents btnPermirDesconto As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ckPendentesDesconto As System.Windows.Forms.CheckBox
+    Friend WithEvents CD_ORCAMENTO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_FILIAL As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_USUARIO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_USUARIO_AUTORIZOU As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_STATUS As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_STATUS As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_STATUS_SITUACAO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_STATUS_SITUACAO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DT_EMISSAO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_ENTIDADE As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_ENTIDADE As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_CARTEIRA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_CARTEIRA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_FORMA_PAGAMENTO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_FORMA_PAGAMENTO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_TRANSPORTADOR As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_TRANSPORTADOR As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_CIDADE_ENTIDADE As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_UF_ENTIDADE As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_VENDEDOR As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_CLASSIFICACAO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_LIMITE_CREDITO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_DESCONTO_ORCAMENTO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_TOTAL_PEDIDO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_TOTAL_ORCAMENTO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents PR_DESCONTO_ORCAMENTO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_DESCONTO_ITENS_ORCAMENTO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_VENDEDOR As System.Windows.Forms.DataGridViewTextBoxColumn
+End Class

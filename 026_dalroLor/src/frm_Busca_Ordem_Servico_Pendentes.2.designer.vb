@@ -1,0 +1,53 @@
+Partial Class frm_Busca_Ordem_Servico_Pendentes
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents Nav_Bar As System.Windows.Forms.BindingNavigator
+    Friend WithEvents BindingNavigatorCountItem As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents btn_Ajuda As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BindingNavigatorMoveFirstItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorMovePreviousItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BindingNavigatorPositionItem As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents BindingNavigatorSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BindingNavigatorMoveNextItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorMoveLastItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Sair As System.Windows.Forms.ToolStripButton
+    Friend WithEvents dgv_Detalhamento As System.Windows.Forms.DataGridView
+    Friend WithEvents pnl_Itens As System.Windows.Forms.Panel
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Finalizar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Refresh As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Atualiza_Status As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Gerar_Nota_Fiscal As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Voltar_Status As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Detalhamento As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents btn_HistoricoResumido_Cliente As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_AbrirCadastroDaEntidadeSelecionada As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Analise_Credito As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Historico_Cliente As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Autorizar_Orcamento As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tim_Pesquisa As System.Windows.Forms.Timer
+    Friend WithEvents btn_Verificar_Desconto As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Contas_AReceber As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tab_Principal As System.Windows.Forms.TabControl
+    Friend WithEvents tab_Produtos As System.Windows.Forms.TabPage
+    Friend WithEvents tab_Servicos As System.Windows.Forms.TabPage
+    Friend WithEvents dgv_Pesquisa_Servico As System.Windows.Forms.DataGridView
+    Friend WithEvents gb_Filtro As System.Windows.Forms.GroupBox
+    Friend WithEvents btn_Filtro_Orcamento_Pendente As System.Windows.Forms.ToolStripButton
+    Friend WithEvents dgv_Pesquisa As System.Windows.Forms.DataGridView
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents txt_VlFinal As System.Windows.Forms.TextBox
+    Friend WithEvents txt_VlInicial As System.Windows.Forms.TextBox
+    Friend WithEvents txt_DtEmissao_Inicial As System.Windows.Forms.TextBox
+    Friend WithEvents txt_DtEmissao_Final As System.Windows.Forms.TextBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+End Class

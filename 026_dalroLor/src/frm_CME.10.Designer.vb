@@ -1,0 +1,54 @@
+Partial Class frm_CME
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cmb_ISIMP As System.Windows.Forms.ComboBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Scanc As System.Windows.Forms.ComboBox
+    Friend WithEvents btn_Operacao_ANP As System.Windows.Forms.Button
+    Friend WithEvents txt_Operacao_ANP As System.Windows.Forms.TextBox
+    Friend WithEvents Label51 As System.Windows.Forms.Label
+    Friend WithEvents btn_Operacao_ANP_Nao_Regulados As System.Windows.Forms.Button
+    Friend WithEvents txt_Operacao_ANP_Nao_Regulados As System.Windows.Forms.TextBox
+    Friend WithEvents Label52 As System.Windows.Forms.Label
+    Friend WithEvents Label53 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Mostrar_LMP As System.Windows.Forms.ComboBox
+    Friend WithEvents Label54 As System.Windows.Forms.Label
+    Friend WithEvents cmb_BaseICMSST_SCANC As System.Windows.Forms.ComboBox
+    Friend WithEvents Label55 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Venda_Fora As System.Windows.Forms.ComboBox
+    Friend WithEvents Label57 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Movimenta_Limite_Credito As System.Windows.Forms.ComboBox
+    Friend WithEvents btn_Historico_Alteracoes As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Label58 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Diferimento_ICMS As System.Windows.Forms.ComboBox
+    Friend WithEvents Label59 As System.Windows.Forms.Label
+    Friend WithEvents txt_PrDiferimento As System.Windows.Forms.TextBox
+    Friend WithEvents Label60 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Zera_Base_Valor_ICMS As System.Windows.Forms.ComboBox
+    Friend WithEvents Label61 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Exportacao As System.Windows.Forms.ComboBox
+    Friend WithEvents Label62 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Credito_IPI As System.Windows.Forms.ComboBox
+    Friend WithEvents Label63 As System.Windows.Forms.Label
+    Friend WithEvents Label64 As System.Windows.Forms.Label
+    Friend WithEvents Label65 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Desabilita_Calculo_Impostos As System.Windows.Forms.ComboBox
+    Friend WithEvents Label66 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Total_Produto_Total_NFe As System.Windows.Forms.ComboBox
+    Friend WithEvents txt_Empresa As System.Windows.Forms.TextBox
+    Friend WithEvents Label67 As System.Windows.Forms.Label
+    Friend WithEvents btn_Empresa As System.Windows.Forms.Button
+    Friend WithEvents lbl_Empresa As System.Windows.Forms.Label
+    Friend WithEvents lbl_Tipo_Credito_PisCofins As System.Windows.Forms.Label
+    Friend WithEvents btn_Tipo_Credito_PisCofins As System.Windows.Forms.Button
+    Friend WithEvents txt_Tipo_Credito_PisCofins As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Tipo_Debito_PisCofins As System.Windows.Forms.Label
+    Friend WithEvents btn_Tipo_Debito_PisCofins As System.Windows.Forms.Button
+    Friend WithEvents txt_Tipo_Debito_PisCofins As System.Windows.Forms.TextBox
+    Friend WithEvents Label68 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Rel_Faturamento As System.Windows.Forms.ComboBox
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents cmb_IPI_BaseICMSST As System.Windows.Forms.ComboBox
+    Friend WithEvents Label74 As System.Windows.Forms.Label
+    Friend WithEvents btn_PesqRegra_Custo_Final As System.Windows.Forms.Button
+End Class

@@ -1,0 +1,52 @@
+Partial Class frm_CME
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txt_Regra_Custo_Final As System.Windows.Forms.TextBox
+    Friend WithEvents lab_Deduzir_ICMS_Zerar_Base_Valor_ICMS As System.Windows.Forms.Label
+    Friend WithEvents cmb_Deduzir_ICMS_Zerar_Base_Valor_ICMS As System.Windows.Forms.ComboBox
+    Friend WithEvents gb_Opcoes_ST As System.Windows.Forms.GroupBox
+    Friend WithEvents Label69 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Atualiza_Valor_Reposicao As System.Windows.Forms.ComboBox
+    Friend WithEvents Label70 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Frete_BaseICMS As System.Windows.Forms.ComboBox
+    Friend WithEvents Label71 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Tributacao_ISSQN As System.Windows.Forms.ComboBox
+    Friend WithEvents Label72 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Outros_Valores_BaseICMS As System.Windows.Forms.ComboBox
+    Friend WithEvents Label73 As System.Windows.Forms.Label
+    Friend WithEvents btn_Regra_OBS_NF As System.Windows.Forms.Button
+    Friend WithEvents txt_Regra_OBS_NF As System.Windows.Forms.TextBox
+    Friend WithEvents Label75 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Pauta_Somente_ICMSST As System.Windows.Forms.ComboBox
+    Friend WithEvents Label77 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Soma_ICMS_Total_NF As System.Windows.Forms.ComboBox
+    Friend WithEvents Label76 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Soma_Frete_BIPI As System.Windows.Forms.ComboBox
+    Friend WithEvents Label78 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Deduzir_Icms_Normal_Icms_ST As System.Windows.Forms.ComboBox
+    Friend WithEvents Label79 As System.Windows.Forms.Label
+    Friend WithEvents btn_Regra_OBS_Item As System.Windows.Forms.Button
+    Friend WithEvents txt_Regra_OBS_Item As System.Windows.Forms.TextBox
+    Friend WithEvents Label82 As System.Windows.Forms.Label
+    Friend WithEvents btn_Regra_Valor_ICMSST As System.Windows.Forms.Button
+    Friend WithEvents txt_Regra_Valor_ICMSST As System.Windows.Forms.TextBox
+    Friend WithEvents Label83 As System.Windows.Forms.Label
+    Friend WithEvents btn_Regra_Valor_ICMS As System.Windows.Forms.Button
+    Friend WithEvents txt_Regra_Valor_ICMS As System.Windows.Forms.TextBox
+    Friend WithEvents Label81 As System.Windows.Forms.Label
+    Friend WithEvents btn_Regra_Base_ICMSST As System.Windows.Forms.Button
+    Friend WithEvents txt_Regra_Base_ICMSST As System.Windows.Forms.TextBox
+    Friend WithEvents Label80 As System.Windows.Forms.Label
+    Friend WithEvents btn_Regra_Base_ICMS As System.Windows.Forms.Button
+    Friend WithEvents txt_Regra_Base_ICMS As System.Windows.Forms.TextBox
+    Friend WithEvents Label84 As System.Windows.Forms.Label
+    Friend WithEvents btn_Regra_Base_IPI As System.Windows.Forms.Button
+    Friend WithEvents txt_Regra_Base_IPI As System.Windows.Forms.TextBox
+    Friend WithEvents Label86 As System.Windows.Forms.Label
+    Friend WithEvents cmb_RedICMSST As System.Windows.Forms.ComboBox
+    Friend WithEvents Label87 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Soma_II_Total_NF As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_SitTributaria_ISS As System.Windows.Forms.Label
+    Friend WithEvents btn_SitTributaria_ISS As System.Windows.Forms.Button
+    Friend WithEvents Label88 As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,49 @@
+Partial Class frm_CME
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txt_Regra_Valor_ICMS_ST_GNRE As System.Windows.Forms.TextBox
+	Friend WithEvents Label142 As System.Windows.Forms.Label
+    Friend WithEvents btn_Regra_Valor_ICMS_ST_GNRE As System.Windows.Forms.Button
+    Friend WithEvents txt_Regra_Base_ICMS_ST_GNRE As System.Windows.Forms.TextBox
+	Friend WithEvents Label141 As System.Windows.Forms.Label
+    Friend WithEvents btn_Regra_Base_ICMS_ST_GNRE As System.Windows.Forms.Button
+    Friend WithEvents txtEnquadramentoIPI As System.Windows.Forms.TextBox
+    Friend WithEvents btnEnquadramentoIPI As System.Windows.Forms.Button
+    Friend WithEvents Label143 As System.Windows.Forms.Label
+    Friend WithEvents lblEnquadramentoIPI As System.Windows.Forms.Label
+    Friend WithEvents txt_Regra_DIFAL_Base_ICMS_Valor_UF_Remetente As System.Windows.Forms.TextBox
+    Friend WithEvents Label146 As System.Windows.Forms.Label
+    Friend WithEvents btn_Regra_DIFAL_Base_ICMS_Valor_UF_Remetente As System.Windows.Forms.Button
+    Friend WithEvents txt_Regra_DIFAL_Base_ICMS_Valor_UF_Destino As System.Windows.Forms.TextBox
+    Friend WithEvents Label145 As System.Windows.Forms.Label
+    Friend WithEvents btn_Regra_DIFAL_Base_ICMS_Valor_UF_Destino As System.Windows.Forms.Button
+    Friend WithEvents txt_Regra_DIFAL_Base_ICMS_UF_Destino As System.Windows.Forms.TextBox
+    Friend WithEvents Label144 As System.Windows.Forms.Label
+    Friend WithEvents btn_Regra_DIFAL_Base_ICMS_UF_Destino As System.Windows.Forms.Button
+	Friend WithEvents Label147 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Gerar_Base_ISS As System.Windows.Forms.ComboBox
+	Friend WithEvents Label148 As System.Windows.Forms.Label
+	Friend WithEvents Label149 As System.Windows.Forms.Label
+    Friend WithEvents cmb_AtualizaUltimaCompra As System.Windows.Forms.ComboBox
+    Friend WithEvents Label150 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Simples_Faturamento_Entrega_Futura As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_DescricaoAnexo As System.Windows.Forms.Label
+    Friend WithEvents btn_Anexo As System.Windows.Forms.Button
+    Friend WithEvents txt_Anexo As System.Windows.Forms.TextBox
+    Friend WithEvents cmb_TipoAnexo As System.Windows.Forms.ComboBox
+    Friend WithEvents Label152 As System.Windows.Forms.Label
+    Friend WithEvents Label151 As System.Windows.Forms.Label
+    Friend WithEvents label_126 As System.Windows.Forms.Label
+	Friend WithEvents cmb_GerarICMSSTRetidoAnteriormente As System.Windows.Forms.ComboBox
+	Friend WithEvents txt_Regra_Ressarcimento_ICMS_ST As System.Windows.Forms.TextBox
+	Friend WithEvents Label126 As System.Windows.Forms.Label
+	Friend WithEvents btn_Regra_Ressarcimento_ICMS_ST As System.Windows.Forms.Button
+    Friend WithEvents Label153 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Importar_PIS_COFINS_Conforme_XML_NFe As System.Windows.Forms.ComboBox
+    Friend WithEvents Label154 As System.Windows.Forms.Label
+    Friend WithEvents cmbGeraLocalPrestacaoNFSEInformado As System.Windows.Forms.ComboBox
+    Friend WithEvents pnl_geraPrestacao As System.Windows.Forms.Panel
+    Friend WithEvents pnl_naturezaDevolucao As System.Windows.Forms.Panel
+    Friend WithEvents pnl_cfopServico As System.Windows.Forms.Panel
+    Friend WithEvents pnl_extensaoVista As System.Windows.Forms.Panel
+End Class

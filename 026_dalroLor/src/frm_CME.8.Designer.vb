@@ -1,0 +1,49 @@
+Partial Class frm_CME
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txt_CFOP_Servico As TextBox
+    Friend WithEvents lbl_CFOP_ECF As Label
+    Friend WithEvents btn_CFOP_ECF As Button
+    Friend WithEvents Label27 As Label
+    Friend WithEvents txt_CFOP_ECF As TextBox
+    Friend WithEvents Label31 As Label
+    Friend WithEvents cmb_Funrural As ComboBox
+    Friend WithEvents Label32 As Label
+    Friend WithEvents cmb_IPI_BaseICMS As ComboBox
+    Friend WithEvents Label33 As Label
+    Friend WithEvents cmb_ZonaFranca As ComboBox
+    Friend WithEvents Label34 As Label
+    Friend WithEvents cmb_DifAliquota As ComboBox
+    Friend WithEvents Label26 As Label
+    Friend WithEvents cmb_RedICMS As ComboBox
+    Friend WithEvents Label23 As Label
+    Friend WithEvents cmb_CustoMedio As ComboBox
+    Friend WithEvents lbl_SitTributaria As Label
+    Friend WithEvents btn_SitTributaria As Button
+    Friend WithEvents Label14 As Label
+    Friend WithEvents txt_SitTributaria As TextBox
+    Friend WithEvents Label3 As Label
+    Friend WithEvents cmb_Faturamento As ComboBox
+    Friend WithEvents Label6 As Label
+    Friend WithEvents cmb_ModBC As ComboBox
+    Friend WithEvents Label10 As Label
+    Friend WithEvents cmb_ModBCST As ComboBox
+    Friend WithEvents Label12 As Label
+    Friend WithEvents txt_Extensao_Contabil As TextBox
+    Friend WithEvents Label15 As Label
+    Friend WithEvents cmb_SubTributaria As ComboBox
+    Friend WithEvents Label28 As Label
+    Friend WithEvents cmb_IRRF As ComboBox
+    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+    Friend WithEvents btn_Mensagens As ToolStripButton
+    Friend WithEvents btn_Contabilizacao As ToolStripButton
+    Friend WithEvents txt_Codigo As TextBox
+    Friend WithEvents Label35 As Label
+    Friend WithEvents cmb_Contabilidade As ComboBox
+    Friend WithEvents gb_STSaidas As GroupBox
+    Friend WithEvents lbl_SitTributaria_PIS_Saida As Label
+    Friend WithEvents btn_SitTributaria_PIS_Saida As Button
+    Friend WithEvents Label49 As Label
+    Friend WithEvents txt_SitTributaria_PIS_Saida As TextBox
+    Friend WithEvents lbl_SitTributaria_IPI_Saida As Label
+End Class

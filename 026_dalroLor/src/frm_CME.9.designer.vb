@@ -1,0 +1,56 @@
+Partial Class frm_CME
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btn_SitTributaria_IPI_Saida As System.Windows.Forms.Button
+    Friend WithEvents Label45 As System.Windows.Forms.Label
+    Friend WithEvents txt_SitTributaria_IPI_Saida As System.Windows.Forms.TextBox
+    Friend WithEvents gb_STEntradas As System.Windows.Forms.GroupBox
+    Friend WithEvents lbl_SitTributaria_PIS_Entrada As System.Windows.Forms.Label
+    Friend WithEvents btn_SitTributaria_PIS_Entrada As System.Windows.Forms.Button
+    Friend WithEvents Label47 As System.Windows.Forms.Label
+    Friend WithEvents txt_SitTributaria_PIS_Entrada As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_SitTributaria_IPI_Entrada As System.Windows.Forms.Label
+    Friend WithEvents btn_SitTributaria_IPI_Entrada As System.Windows.Forms.Button
+    Friend WithEvents Label43 As System.Windows.Forms.Label
+    Friend WithEvents txt_SitTributaria_IPI_Entrada As System.Windows.Forms.TextBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Informar_Conta_Entradas As System.Windows.Forms.ComboBox
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Copiar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents cmb_II As System.Windows.Forms.ComboBox
+    Friend WithEvents gb_Opcoes_Integracao As System.Windows.Forms.GroupBox
+    Friend WithEvents Label38 As Label
+    Friend WithEvents cmb_Diferenca_Base_Valor_Contabil As ComboBox
+    Friend WithEvents Label37 As Label
+    Friend WithEvents cmb_Base_Icms_Zero As ComboBox
+    Friend WithEvents Label39 As Label
+    Friend WithEvents cmb_PreEmprego As ComboBox
+    Friend WithEvents Label40 As Label
+    Friend WithEvents cmb_CAL_PRECO_VENDA_MARKUP As ComboBox
+    Friend WithEvents Label41 As Label
+    Friend WithEvents txt_Extensao_Contabil_AVista As TextBox
+    Friend WithEvents Label42 As Label
+    Friend WithEvents cmb_Royaltie As ComboBox
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents mnu_Atualizar_Compras_Entradas As ToolStripDropDownButton
+    Friend WithEvents btn_Atualizar_Impostos_Compras_Entradas As ToolStripMenuItem
+    Friend WithEvents Label44 As Label
+    Friend WithEvents cmb_RegraVenda_SubGrupo As ComboBox
+    Friend WithEvents Label48 As Label
+    Friend WithEvents cmb_CSLL As ComboBox
+    Friend WithEvents Label46 As Label
+    Friend WithEvents cmb_INSS_Servico As ComboBox
+    Friend WithEvents Label50 As Label
+    Friend WithEvents cmb_ModBCINSS As ComboBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Rel_Fiscal As System.Windows.Forms.ComboBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Venda_Ordem As System.Windows.Forms.ComboBox
+    Friend WithEvents txt_TipoDoc As System.Windows.Forms.TextBox
+    Friend WithEvents lab_TipoDoc As System.Windows.Forms.Label
+    Friend WithEvents btn_TipoDoc As System.Windows.Forms.Button
+    Friend WithEvents lbl_TipoDoc As Label
+    Friend WithEvents gb_TRR As GroupBox
+    Friend WithEvents Label8 As Label
+End Class

@@ -1,0 +1,52 @@
+Partial Class frm_CME
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txt_SitTributaria_ISS As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_CME_Devolucao As System.Windows.Forms.Label
+    Friend WithEvents btn_CME_Devolucao As System.Windows.Forms.Button
+    Friend WithEvents Label89 As System.Windows.Forms.Label
+    Friend WithEvents txt_CME_Devolucao As System.Windows.Forms.TextBox
+    Friend WithEvents Label56 As System.Windows.Forms.Label
+    Friend WithEvents cmb_ISS As System.Windows.Forms.ComboBox
+    Friend WithEvents Label90 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Pis_Cofins_Quantidade As System.Windows.Forms.ComboBox
+    Friend WithEvents Label91 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Deduzir_Desconto_Rateado_Impostos_Servicos As System.Windows.Forms.ComboBox
+    Friend WithEvents Label94 As System.Windows.Forms.Label
+    Friend WithEvents btn_Regra_Valor_Cofins As System.Windows.Forms.Button
+    Friend WithEvents txt_Regra_Valor_Cofins As System.Windows.Forms.TextBox
+    Friend WithEvents Label95 As System.Windows.Forms.Label
+    Friend WithEvents btn_Regra_Base_Cofins As System.Windows.Forms.Button
+    Friend WithEvents txt_Regra_Base_Cofins As System.Windows.Forms.TextBox
+    Friend WithEvents Label92 As System.Windows.Forms.Label
+    Friend WithEvents btn_Regra_Valor_PIS As System.Windows.Forms.Button
+    Friend WithEvents txt_Regra_Valor_PIS As System.Windows.Forms.TextBox
+    Friend WithEvents Label93 As System.Windows.Forms.Label
+    Friend WithEvents btn_Regra_Base_PIS As System.Windows.Forms.Button
+    Friend WithEvents txt_Regra_Base_PIS As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Atualizar_Estoque_Faturamento As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Atualizar_Estoque_OutrasNF As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Atualizar_Estoque_Faturamento_Atual As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Atualizar_Estoque_OutrasNF_Atual As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Label97 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Somar_Frete_Base_Cofins As System.Windows.Forms.ComboBox
+    Friend WithEvents Label98 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Somar_IPI_Base_Cofins As System.Windows.Forms.ComboBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Somar_Frete_Base_PIS As System.Windows.Forms.ComboBox
+    Friend WithEvents Label96 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Somar_IPI_Base_PIS As System.Windows.Forms.ComboBox
+    Friend WithEvents Label99 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Credita_Icms As System.Windows.Forms.ComboBox
+    Friend WithEvents Label100 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Credita_Icms_ST As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_Operacao_ST As System.Windows.Forms.Label
+    Friend WithEvents txt_Operacao_ST As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Operacao_ST As System.Windows.Forms.Button
+    Friend WithEvents Label103 As System.Windows.Forms.Label
+    Friend WithEvents Label101 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Antecipacao_ST As System.Windows.Forms.ComboBox
+    Friend WithEvents pnl_Cabecalho As System.Windows.Forms.Panel
+    Friend WithEvents stb_Usuarios As System.Windows.Forms.StatusStrip
+    Friend WithEvents ed_DtCadastro As System.Windows.Forms.ToolStripStatusLabel
+End Class

@@ -1,0 +1,51 @@
+Partial Class frm_Clientes
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txt_Codigo As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Cod As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents grp2InfoViajante As System.Windows.Forms.GroupBox
+    Friend WithEvents Panel59 As System.Windows.Forms.Panel
+    Friend WithEvents txtNumeroDocumento As System.Windows.Forms.TextBox
+    Friend WithEvents Label165 As System.Windows.Forms.Label
+    Friend WithEvents Panel56 As System.Windows.Forms.Panel
+    Friend WithEvents txtTipoDocumentoViajante As System.Windows.Forms.TextBox
+    Friend WithEvents btnTipoDocumentoViajante As System.Windows.Forms.Button
+    Friend WithEvents lblTipoDocumentoViajante As System.Windows.Forms.Label
+    Friend WithEvents Label164 As System.Windows.Forms.Label
+    Friend WithEvents grp3InfoOpcionaisConsentimento As System.Windows.Forms.GroupBox
+    Friend WithEvents grb4EnderecoEntrega As System.Windows.Forms.GroupBox
+    Friend WithEvents lkb_Endereco_Entrega As System.Windows.Forms.LinkLabel
+    Friend WithEvents lbl_Cidade_Entrega As System.Windows.Forms.Label
+    Friend WithEvents btn_Cidade_Entrega As System.Windows.Forms.Button
+    Friend WithEvents Label63 As System.Windows.Forms.Label
+    Friend WithEvents txt_Cidade_Entrega As System.Windows.Forms.TextBox
+    Friend WithEvents txt_CEP_Entrega As System.Windows.Forms.TextBox
+    Friend WithEvents Label64 As System.Windows.Forms.Label
+    Friend WithEvents txt_Endereco_Entrega As System.Windows.Forms.TextBox
+    Friend WithEvents Label65 As System.Windows.Forms.Label
+    Friend WithEvents txt_Numero_Entrega As System.Windows.Forms.TextBox
+    Friend WithEvents Label66 As System.Windows.Forms.Label
+    Friend WithEvents txt_Letra_Entrega As System.Windows.Forms.TextBox
+    Friend WithEvents Label67 As System.Windows.Forms.Label
+    Friend WithEvents txt_CxPostal_Entrega As System.Windows.Forms.TextBox
+    Friend WithEvents Label68 As System.Windows.Forms.Label
+    Friend WithEvents txt_Complemento_Entrega As System.Windows.Forms.TextBox
+    Friend WithEvents Label69 As System.Windows.Forms.Label
+    Friend WithEvents txt_Bairro_Entrega As System.Windows.Forms.TextBox
+    Friend WithEvents Label70 As System.Windows.Forms.Label
+    Friend WithEvents Panel54 As System.Windows.Forms.Panel
+    Friend WithEvents Panel44 As System.Windows.Forms.Panel
+    Friend WithEvents Panel83 As System.Windows.Forms.Panel
+    Friend WithEvents Panel82 As System.Windows.Forms.Panel
+    Friend WithEvents Panel81 As System.Windows.Forms.Panel
+    Friend WithEvents Panel80 As System.Windows.Forms.Panel
+    Friend WithEvents Panel62 As System.Windows.Forms.Panel
+    Friend WithEvents Panel61 As System.Windows.Forms.Panel
+    Friend WithEvents grb5PessoaFisica As System.Windows.Forms.GroupBox
+    Friend WithEvents Panel55 As System.Windows.Forms.Panel
+    Friend WithEvents txt_DtAniversario As System.Windows.Forms.TextBox
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents Label115 As System.Windows.Forms.Label
+    Friend WithEvents txt_RG_DtEmissao As System.Windows.Forms.TextBox
+End Class

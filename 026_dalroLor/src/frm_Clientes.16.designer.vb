@@ -1,0 +1,54 @@
+Partial Class frm_Clientes
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txt_Cidade_Trabalho As System.Windows.Forms.TextBox
+    Friend WithEvents txt_Endereco_Trabalho As System.Windows.Forms.TextBox
+    Friend WithEvents Label82 As System.Windows.Forms.Label
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents txt_RG As System.Windows.Forms.TextBox
+    Friend WithEvents Label38 As System.Windows.Forms.Label
+    Friend WithEvents txt_Profissao As System.Windows.Forms.TextBox
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents txt_Naturalidade As System.Windows.Forms.TextBox
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents txt_Escolaridade As System.Windows.Forms.TextBox
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents txt_EmpresaTrabalho As System.Windows.Forms.TextBox
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents txt_Mae As System.Windows.Forms.TextBox
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents txt_Pai As System.Windows.Forms.TextBox
+    Friend WithEvents Panel95 As System.Windows.Forms.Panel
+    Friend WithEvents Panel94 As System.Windows.Forms.Panel
+    Friend WithEvents Panel93 As System.Windows.Forms.Panel
+    Friend WithEvents Panel92 As System.Windows.Forms.Panel
+    Friend WithEvents Panel91 As System.Windows.Forms.Panel
+    Friend WithEvents Panel90 As System.Windows.Forms.Panel
+    Friend WithEvents Panel89 As System.Windows.Forms.Panel
+    Friend WithEvents Panel88 As System.Windows.Forms.Panel
+    Friend WithEvents Panel87 As System.Windows.Forms.Panel
+    Friend WithEvents Panel86 As System.Windows.Forms.Panel
+    Friend WithEvents Panel85 As System.Windows.Forms.Panel
+    Friend WithEvents Panel84 As System.Windows.Forms.Panel
+    Friend WithEvents Panel99 As System.Windows.Forms.Panel
+    Friend WithEvents Panel98 As System.Windows.Forms.Panel
+    Friend WithEvents Panel97 As System.Windows.Forms.Panel
+    Friend WithEvents Panel96 As System.Windows.Forms.Panel
+    Friend WithEvents Panel103 As System.Windows.Forms.Panel
+    Friend WithEvents Panel102 As System.Windows.Forms.Panel
+    Friend WithEvents Panel101 As System.Windows.Forms.Panel
+    Friend WithEvents Panel100 As System.Windows.Forms.Panel
+    Friend WithEvents Panel106 As System.Windows.Forms.Panel
+    Friend WithEvents Panel105 As System.Windows.Forms.Panel
+    Friend WithEvents Label85 As System.Windows.Forms.Label
+    Friend WithEvents txt_VlRenda_Familiar As System.Windows.Forms.TextBox
+    Friend WithEvents Panel104 As System.Windows.Forms.Panel
+    Friend WithEvents grb6Conjuge As System.Windows.Forms.GroupBox
+    Friend WithEvents txt_CPF_Conjuge As System.Windows.Forms.TextBox
+    Friend WithEvents txt_Conjuge As System.Windows.Forms.TextBox
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents Label79 As System.Windows.Forms.Label
+    Friend WithEvents txt_DtNascimento_Conjuge As System.Windows.Forms.TextBox
+    Friend WithEvents txt_Profissao_Conjuge As System.Windows.Forms.TextBox
+    Friend WithEvents Label87 As System.Windows.Forms.Label
+End Class

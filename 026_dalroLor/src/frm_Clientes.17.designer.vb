@@ -1,0 +1,53 @@
+Partial Class frm_Clientes
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txt_Empresa_Conjuge As TextBox
+    Friend WithEvents Label88 As Label
+    Friend WithEvents Label89 As Label
+    Friend WithEvents txt_Endereco_Trabalho_Conjuge As TextBox
+    Friend WithEvents Label91 As Label
+    Friend WithEvents txt_Bairro_Trabalho_Conjuge As TextBox
+    Friend WithEvents Label90 As Label
+    Friend WithEvents txt_Complemento_Trabalho_Conjuge As TextBox
+    Friend WithEvents txt_Cidade_Trabalho_Conjuge As TextBox
+    Friend WithEvents Label93 As Label
+    Friend WithEvents btn_Cidade_Trabalho_Conjuge As Button
+    Friend WithEvents lbl_Cidade_Trabalho_Conjuge As Label
+    Friend WithEvents Label94 As Label
+    Friend WithEvents txt_CEP_Trabalho_Conjuge As TextBox
+    Friend WithEvents Label101 As Label
+    Friend WithEvents Label95 As Label
+    Friend WithEvents Label100 As Label
+    Friend WithEvents txt_DtAdmissao_Conjuge As TextBox
+    Friend WithEvents txt_RG_Conjuge As TextBox
+    Friend WithEvents Label97 As Label
+    Friend WithEvents txt_VlSalario_Conjuge As TextBox
+    Friend WithEvents txt_NrDDD_Trabalho_Conjuge As TextBox
+    Friend WithEvents Label99 As Label
+    Friend WithEvents txt_Telefone_Trabalho_Conjuge As TextBox
+    Friend WithEvents Label98 As Label
+    Friend WithEvents Label96 As Label
+    Friend WithEvents txt_Email_Conjuge As TextBox
+    Friend WithEvents Panel109 As Panel
+    Friend WithEvents Panel108 As Panel
+    Friend WithEvents Panel107 As Panel
+    Friend WithEvents Panel112 As Panel
+    Friend WithEvents Panel111 As Panel
+    Friend WithEvents Panel110 As Panel
+    Friend WithEvents Panel119 As Panel
+    Friend WithEvents Panel118 As Panel
+    Friend WithEvents Panel117 As Panel
+    Friend WithEvents Panel116 As Panel
+    Friend WithEvents Panel115 As Panel
+    Friend WithEvents Panel114 As Panel
+    Friend WithEvents Panel113 As Panel
+    Friend WithEvents Panel120 As Panel
+    Friend WithEvents Panel126 As Panel
+    Friend WithEvents Panel125 As Panel
+    Friend WithEvents Panel124 As Panel
+    Friend WithEvents Panel123 As Panel
+    Friend WithEvents Panel122 As Panel
+    Friend WithEvents Panel121 As Panel
+    Friend WithEvents Panel128 As Panel
+    Friend WithEvents Panel127 As Panel
+End Class

@@ -1,0 +1,53 @@
+Partial Class frm_Clientes
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txt_Moeda As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Frete As System.Windows.Forms.Label
+    Friend WithEvents btn_Frete As System.Windows.Forms.Button
+    Friend WithEvents Label46 As System.Windows.Forms.Label
+    Friend WithEvents txt_Frete As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Transportador As System.Windows.Forms.Label
+    Friend WithEvents btn_Transportador As System.Windows.Forms.Button
+    Friend WithEvents Label41 As System.Windows.Forms.Label
+    Friend WithEvents txt_Transportador As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Tabela_Preco As System.Windows.Forms.Label
+    Friend WithEvents btn_Tabela_Preco As System.Windows.Forms.Button
+    Friend WithEvents Label48 As System.Windows.Forms.Label
+    Friend WithEvents txt_Tabela_Preco As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Forma_Pagamento As System.Windows.Forms.Label
+    Friend WithEvents btn_Forma_Pagamento As System.Windows.Forms.Button
+    Friend WithEvents Label40 As System.Windows.Forms.Label
+    Friend WithEvents txt_Forma_Pagamento As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Carteira As System.Windows.Forms.Label
+    Friend WithEvents btn_Carteira As System.Windows.Forms.Button
+    Friend WithEvents Label42 As System.Windows.Forms.Label
+    Friend WithEvents txt_Carteira As System.Windows.Forms.TextBox
+    Friend WithEvents Panel131 As System.Windows.Forms.Panel
+    Friend WithEvents Panel136 As System.Windows.Forms.Panel
+    Friend WithEvents Panel135 As System.Windows.Forms.Panel
+    Friend WithEvents Panel134 As System.Windows.Forms.Panel
+    Friend WithEvents Panel133 As System.Windows.Forms.Panel
+    Friend WithEvents Panel132 As System.Windows.Forms.Panel
+    Friend WithEvents Panel147 As System.Windows.Forms.Panel
+    Friend WithEvents Panel145 As System.Windows.Forms.Panel
+    Friend WithEvents Panel144 As System.Windows.Forms.Panel
+    Friend WithEvents Panel143 As System.Windows.Forms.Panel
+    Friend WithEvents Panel142 As System.Windows.Forms.Panel
+    Friend WithEvents Panel141 As System.Windows.Forms.Panel
+    Friend WithEvents Panel140 As System.Windows.Forms.Panel
+    Friend WithEvents Panel139 As System.Windows.Forms.Panel
+    Friend WithEvents Panel138 As System.Windows.Forms.Panel
+    Friend WithEvents Panel137 As System.Windows.Forms.Panel
+    Friend WithEvents Panel150 As System.Windows.Forms.Panel
+    Friend WithEvents Panel149 As System.Windows.Forms.Panel
+    Friend WithEvents Panel148 As System.Windows.Forms.Panel
+    Friend WithEvents txt_DtLimite_Credito As System.Windows.Forms.TextBox
+    Friend WithEvents Label147 As System.Windows.Forms.Label
+    Friend WithEvents Panel79 As System.Windows.Forms.Panel
+    Friend WithEvents txt_Convenio As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Convenio As System.Windows.Forms.Label
+    Friend WithEvents Label146 As System.Windows.Forms.Label
+    Friend WithEvents btn_Convenio As System.Windows.Forms.Button
+    Friend WithEvents ed_Vl_Credito_Utilizado As System.Windows.Forms.TextBox
+    Friend WithEvents Label163 As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,55 @@
+Partial Class frm_Clientes
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txt_Empresa_Convenio As System.Windows.Forms.TextBox
+    Friend WithEvents Label153 As System.Windows.Forms.Label
+    Friend WithEvents btn_Empresa_Convenio As System.Windows.Forms.Button
+    Friend WithEvents lbl_Empresa_Convenio As System.Windows.Forms.Label
+    Friend WithEvents txt_VlLimite_Credito As System.Windows.Forms.TextBox
+    Friend WithEvents Label160 As System.Windows.Forms.Label
+    Friend WithEvents Panel50 As System.Windows.Forms.Panel
+    Friend WithEvents txt_Comentarios As System.Windows.Forms.TextBox
+    Friend WithEvents Label62 As System.Windows.Forms.Label
+    Friend WithEvents Panel49 As System.Windows.Forms.Panel
+    Friend WithEvents txt_OBS As System.Windows.Forms.TextBox
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents Panel48 As System.Windows.Forms.Panel
+    Friend WithEvents txt_OBS_NF As System.Windows.Forms.TextBox
+    Friend WithEvents Label71 As System.Windows.Forms.Label
+    Friend WithEvents pnl_Filial As System.Windows.Forms.Panel
+    Friend WithEvents txt_Filiais As System.Windows.Forms.TextBox
+    Friend WithEvents Label148 As System.Windows.Forms.Label
+    Friend WithEvents Label149 As System.Windows.Forms.Label
+    Friend WithEvents Panel52 As System.Windows.Forms.Panel
+    Friend WithEvents txt_NrRegistro_Internacional As System.Windows.Forms.TextBox
+    Friend WithEvents Label144 As System.Windows.Forms.Label
+    Friend WithEvents Panel51 As System.Windows.Forms.Panel
+    Friend WithEvents txt_NrSequencial As System.Windows.Forms.TextBox
+    Friend WithEvents Label125 As System.Windows.Forms.Label
+    Friend WithEvents Panel146 As System.Windows.Forms.Panel
+    Friend WithEvents cmb_Exibir_Historico_Movimentacao As System.Windows.Forms.ComboBox
+    Friend WithEvents Label123 As System.Windows.Forms.Label
+    Friend WithEvents Panel13 As System.Windows.Forms.Panel
+    Friend WithEvents cmbBloquearNFVenda As System.Windows.Forms.ComboBox
+    Friend WithEvents Label159 As System.Windows.Forms.Label
+    Friend WithEvents Panel73 As System.Windows.Forms.Panel
+    Friend WithEvents cmb_Vender_Preco_Custo_Medio As System.Windows.Forms.ComboBox
+    Friend WithEvents Label59 As System.Windows.Forms.Label
+    Friend WithEvents Panel10 As System.Windows.Forms.Panel
+    Friend WithEvents cmb_ExigeOC As System.Windows.Forms.ComboBox
+    Friend WithEvents Label75 As System.Windows.Forms.Label
+    Friend WithEvents panel_tipo_cliente As System.Windows.Forms.Panel
+    Friend WithEvents cmb_FaturamentoBloqueado As System.Windows.Forms.ComboBox
+    Friend WithEvents Label56 As System.Windows.Forms.Label
+    Friend WithEvents Panel43 As System.Windows.Forms.Panel
+    Friend WithEvents txt_NrPeriodicidade_Compras As System.Windows.Forms.TextBox
+    Friend WithEvents Label140 As System.Windows.Forms.Label
+    Friend WithEvents Panel42 As System.Windows.Forms.Panel
+    Friend WithEvents txt_NrDias_Validade_Orcamento As System.Windows.Forms.TextBox
+    Friend WithEvents Label135 As System.Windows.Forms.Label
+    Friend WithEvents Panel41 As System.Windows.Forms.Panel
+    Friend WithEvents txt_NrDiasLibera_Venda As System.Windows.Forms.TextBox
+    Friend WithEvents Label130 As System.Windows.Forms.Label
+    Friend WithEvents txtPercentualRat As System.Windows.Forms.Panel
+    Friend WithEvents txt_NrDia_Padrao_Virada As System.Windows.Forms.TextBox
+End Class

@@ -1,0 +1,57 @@
+Partial Class frm_Clientes
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtPercentualRatFunrural As TextBox
+    Friend WithEvents Label168 As Label
+    Friend WithEvents pnlTipoDesconto As Panel
+    Friend WithEvents cmbTipoDescontoFunrural As ComboBox
+    Friend WithEvents Label167 As Label
+    Friend WithEvents Panel161 As Panel
+    Friend WithEvents Panel160 As Panel
+    Friend WithEvents Panel159 As Panel
+    Friend WithEvents Panel158 As Panel
+    Friend WithEvents Panel39 As Panel
+    Friend WithEvents txt_Grupo As TextBox
+    Friend WithEvents Label61 As Label
+    Friend WithEvents btn_Grupo As Button
+    Friend WithEvents lbl_Grupo As Label
+    Friend WithEvents Panel38 As Panel
+    Friend WithEvents txt_Atividade As TextBox
+    Friend WithEvents Label36 As Label
+    Friend WithEvents btn_Atividade As Button
+    Friend WithEvents lbl_Atividade As Label
+    Friend WithEvents Panel37 As Panel
+    Friend WithEvents txt_Origem As TextBox
+    Friend WithEvents Label20 As Label
+    Friend WithEvents btn_Origem As Button
+    Friend WithEvents lbl_Origem As Label
+    Friend WithEvents Panel36 As Panel
+    Friend WithEvents txt_Regiao As TextBox
+    Friend WithEvents Label21 As Label
+    Friend WithEvents btn_Regiao As Button
+    Friend WithEvents lbl_Regiao As Label
+    Friend WithEvents Panel35 As Panel
+    Friend WithEvents txt_Classificacao As TextBox
+    Friend WithEvents LabelClassificacao As Label
+    Friend WithEvents btn_Classificacao As Button
+    Friend WithEvents lbl_Classificacao As Label
+    Friend WithEvents Panel34 As Panel
+    Friend WithEvents txt_Tipo As TextBox
+    Friend WithEvents Label58 As Label
+    Friend WithEvents btn_Tipo As Button
+    Friend WithEvents lbl_Tipo As Label
+    Friend WithEvents Panel45 As Panel
+    Friend WithEvents gb_Email As GroupBox
+    Friend WithEvents Label143 As Label
+    Friend WithEvents txt_Email_Boletos As TextBox
+    Friend WithEvents Label142 As Label
+    Friend WithEvents txt_Email_Pedidos As TextBox
+    Friend WithEvents pnl_Principal As Panel
+    Friend WithEvents Panel53 As Panel
+    Friend WithEvents Panel46 As Panel
+    Friend WithEvents PanelBackgroud As Panel
+    Friend WithEvents btnBuscarCep As Button
+    Friend WithEvents pnlTipoBairro As Panel
+    Friend WithEvents cmbTipoBairro As ComboBox
+    Friend WithEvents Label169 As Label
+End Class

@@ -1,0 +1,53 @@
+Partial Class frm_Clientes_Configuracao_Financeira
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents bar_Menu As System.Windows.Forms.ToolStrip
+    Friend WithEvents btn_Novo As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Editar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Excluir As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Pesquisar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Salvar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Cancelar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Ajuda As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Informacao As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Sair As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Label1 As Label
+    Friend WithEvents lbl_Cod As Label
+    Friend WithEvents Label3 As Label
+    Friend WithEvents ed_NrCNPJ As TextBox
+    Friend WithEvents Label6 As Label
+    Friend WithEvents ed_Entidade As TextBox
+    Friend WithEvents Label7 As Label
+    Friend WithEvents ed_Fantasia As TextBox
+    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+    Friend WithEvents gb_DadosPadrao As GroupBox
+    Friend WithEvents lbl_Tabela_Preco As Label
+    Friend WithEvents btn_Tabela_Preco As Button
+    Friend WithEvents Label48 As Label
+    Friend WithEvents txt_Tabela_Preco As TextBox
+    Friend WithEvents lbl_Forma_Pagamento As Label
+    Friend WithEvents btn_Forma_Pagamento As Button
+    Friend WithEvents Label40 As Label
+    Friend WithEvents txt_Forma_Pagamento As TextBox
+    Friend WithEvents lbl_Carteira As Label
+    Friend WithEvents btn_Carteira As Button
+    Friend WithEvents Label42 As Label
+    Friend WithEvents txt_Carteira As TextBox
+    Friend WithEvents lbl_Vendedor As Label
+    Friend WithEvents btn_Vendedor As Button
+    Friend WithEvents Label44 As Label
+    Friend WithEvents txt_Vendedor As TextBox
+    Friend WithEvents cmb_FaturamentoBloqueado As ComboBox
+    Friend WithEvents Label56 As Label
+    Friend WithEvents lbl_Frete As Label
+    Friend WithEvents btn_Frete As Button
+    Friend WithEvents Label46 As Label
+    Friend WithEvents txt_Frete As TextBox
+    Friend WithEvents lbl_Moeda As Label
+    Friend WithEvents btn_Moeda As Button
+    Friend WithEvents Label60 As Label
+End Class

@@ -1,0 +1,57 @@
+Partial Class frm_Clientes_Configuracao_Financeira
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txt_Moeda As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label74 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Enviar_Boleto_PDF As System.Windows.Forms.ComboBox
+    Friend WithEvents cmb_Enviar_Danfe_PDF As System.Windows.Forms.ComboBox
+    Friend WithEvents Label73 As System.Windows.Forms.Label
+    Friend WithEvents cmb_ExigeOC As System.Windows.Forms.ComboBox
+    Friend WithEvents Label75 As System.Windows.Forms.Label
+    Friend WithEvents cmb_IsentoPISCOFINS As System.Windows.Forms.ComboBox
+    Friend WithEvents Label76 As System.Windows.Forms.Label
+    Friend WithEvents cmb_IsentoICMS As System.Windows.Forms.ComboBox
+    Friend WithEvents Label77 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Desconta_RetencaoNF As System.Windows.Forms.ComboBox
+    Friend WithEvents Label78 As System.Windows.Forms.Label
+    Friend WithEvents txt_Codigo As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Historico_Alteracoes As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents txt_PrJuros As System.Windows.Forms.TextBox
+    Friend WithEvents txt_PrMulta As System.Windows.Forms.TextBox
+    Friend WithEvents Label80 As System.Windows.Forms.Label
+    Friend WithEvents btn_Imprimir As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents btn_CadastroDoCliente As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_FichaCadastral As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lab_NrProtesto As System.Windows.Forms.Label
+    Friend WithEvents txt_NrProtesto As System.Windows.Forms.TextBox
+    Friend WithEvents cmb_Vender_Preco_Custo_Medio As System.Windows.Forms.ComboBox
+    Friend WithEvents Label119 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Retem_ISS As System.Windows.Forms.ComboBox
+    Friend WithEvents Label120 As System.Windows.Forms.Label
+    Friend WithEvents Label121 As System.Windows.Forms.Label
+    Friend WithEvents txt_PrDesconto_Boleto As System.Windows.Forms.TextBox
+    Friend WithEvents Label122 As System.Windows.Forms.Label
+    Friend WithEvents txt_NrDias_Desconto_Boleto As System.Windows.Forms.TextBox
+    Friend WithEvents Label123 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Exibir_Historico_Movimentacao As System.Windows.Forms.ComboBox
+    Friend WithEvents Label126 As System.Windows.Forms.Label
+    Friend WithEvents txt_PrDesconto_Financeiro As System.Windows.Forms.TextBox
+    Friend WithEvents cmb_Retem_IRRF As System.Windows.Forms.ComboBox
+    Friend WithEvents Label128 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Retem_INSS As System.Windows.Forms.ComboBox
+    Friend WithEvents Label127 As System.Windows.Forms.Label
+    Friend WithEvents gb_Retencoes As System.Windows.Forms.GroupBox
+    Friend WithEvents Label131 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Retem_PIS As System.Windows.Forms.ComboBox
+    Friend WithEvents Label132 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Retem_CSLL As System.Windows.Forms.ComboBox
+    Friend WithEvents cmb_Retem_Cofins As System.Windows.Forms.ComboBox
+    Friend WithEvents Label133 As System.Windows.Forms.Label
+    Friend WithEvents Label134 As System.Windows.Forms.Label
+    Friend WithEvents txt_PrCota_Capital_Funrural As System.Windows.Forms.TextBox
+    Friend WithEvents pnl_Cabecalho As System.Windows.Forms.Panel
+    Friend WithEvents stb_Usuarios As System.Windows.Forms.StatusStrip
+    Friend WithEvents ed_DtCadastro As System.Windows.Forms.ToolStripStatusLabel
+End Class

@@ -1,0 +1,69 @@
+Imports Mivorio.Empresarial.Bibliotecas.Utilitarios.Biblioteca_Permissao
+
+Partial Class frm_Compras_Configuracoes
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cmb_Desdobrar_Custos_NF_Compra As System.Windows.Forms.ComboBox
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Finaliza_Entrada_Transferencia As System.Windows.Forms.ComboBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Validar_Estoque_Solicitacao As System.Windows.Forms.ComboBox
+    Friend WithEvents pnl_Principal As System.Windows.Forms.Panel
+    Friend WithEvents gb_Solicitacao As System.Windows.Forms.GroupBox
+    Friend WithEvents gb_NF_Compras As System.Windows.Forms.GroupBox
+    Friend WithEvents gb_Ordem_Compra As System.Windows.Forms.GroupBox
+    Friend WithEvents cmb_Exibir_Consulta_Estoque As System.Windows.Forms.ComboBox
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Grava_Itens_Pesquisa As System.Windows.Forms.ComboBox
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Validar_Saldo_Importacao_Parcial_NF As System.Windows.Forms.ComboBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Validar_Saldo_Importacao_Parcial_OC As System.Windows.Forms.ComboBox
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Exibir_OC_Pendente_Todas_Filiais As System.Windows.Forms.ComboBox
+    Friend WithEvents gb_Ordem_Servico As System.Windows.Forms.GroupBox
+    Friend WithEvents txt_Tipo_Atendimento As System.Windows.Forms.TextBox
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents btn_Tipo_Atendimento As System.Windows.Forms.Button
+    Friend WithEvents lbl_Tipo_Atendimento As System.Windows.Forms.Label
+    Friend WithEvents txt_Status_Situacao As System.Windows.Forms.TextBox
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Status_Situacao As System.Windows.Forms.Label
+    Friend WithEvents btn_Status_Situacao As System.Windows.Forms.Button
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Ordenacao_Itens_NF As System.Windows.Forms.ComboBox
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Importar_Cod_Barras_XML_NFe As System.Windows.Forms.ComboBox
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Nome_Transportador As System.Windows.Forms.ComboBox
+    Friend WithEvents gb_Cotacao_Compra As System.Windows.Forms.GroupBox
+    Friend WithEvents cmb_Gravar_Email_Cotacao_Multipla As System.Windows.Forms.ComboBox
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Exibir_Produtos_Uso_Consumo_Solicitacao_TRF As System.Windows.Forms.ComboBox
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Obrigatorio_Informar_Centro_Custo_Item As System.Windows.Forms.ComboBox
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Imprimir_Lancamento_Finalizar As System.Windows.Forms.ComboBox
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Verifica_Qtde_NF_OC_Importada As System.Windows.Forms.ComboBox
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Gerar_Adiantamento_Devolucao_NF As System.Windows.Forms.ComboBox
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Descontar_Imposto_Retido As System.Windows.Forms.ComboBox
+    Friend WithEvents Label38 As System.Windows.Forms.Label
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Validar_Grade_Tributaria_Importacao_OC As System.Windows.Forms.ComboBox
+    Friend WithEvents cmb_Gerar_OC_Sugestao_Sem_Autorizacao As System.Windows.Forms.ComboBox
+    Friend WithEvents Label39 As Label
+    Friend WithEvents cmb_Qualificacao_Fornecedor_OC_Prazo As ComboBox
+    Friend WithEvents Label42 As Label
+    Friend WithEvents cmb_Qualificacao_Fornecedor_OC_Atrasada As ComboBox
+    Friend WithEvents Label41 As Label
+    Friend WithEvents cmb_Qualificacao_Fornecedor_Automatico As ComboBox
+    Friend WithEvents Label40 As Label
+End Class

@@ -1,0 +1,54 @@
+Partial Class frm_Compras_Cotacao
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents bar_Menu As System.Windows.Forms.ToolStrip
+    Friend WithEvents btn_Novo As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Editar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Excluir As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Pesquisar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Salvar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Cancelar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Ajuda As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Informacao As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Sair As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents btn_Detalhamento As ToolStripDropDownButton
+    Friend WithEvents lbl_Status As Label
+    Friend WithEvents Label7 As Label
+    Friend WithEvents ed_Status As TextBox
+    Friend WithEvents lbl_Filial As Label
+    Friend WithEvents btn_Filial As Button
+    Friend WithEvents txt_Filial As TextBox
+    Friend WithEvents Label2 As Label
+    Friend WithEvents GroupBox1 As GroupBox
+    Friend WithEvents Label27 As Label
+    Friend WithEvents ed_NrItens As TextBox
+    Friend WithEvents btn_Detalhamento_Itens As ToolStripMenuItem
+    Friend WithEvents txt_Comprador As TextBox
+    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
+    Friend WithEvents Label6 As Label
+    Friend WithEvents txt_OBS As TextBox
+    Friend WithEvents lbl_Fornecedor As Label
+    Friend WithEvents btn_Fornecedor As Button
+    Friend WithEvents txt_Fornecedor As TextBox
+    Friend WithEvents btn_Copiar As ToolStripButton
+    Friend WithEvents lbl_Solicitacao As Label
+    Friend WithEvents btn_Solicitacao As Button
+    Friend WithEvents txt_Solicitacao As TextBox
+    Friend WithEvents stb_Usuarios As StatusStrip
+    Friend WithEvents ed_DtCadastro As ToolStripStatusLabel
+    Friend WithEvents lbl_DtCadastro As ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Cadastro As ToolStripStatusLabel
+    Friend WithEvents lbl_Usuario As ToolStripStatusLabel
+    Friend WithEvents ed_DtAtualizacao As ToolStripStatusLabel
+    Friend WithEvents lbl_DtAtualizacao As ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Atualizou As ToolStripStatusLabel
+    Friend WithEvents lbl_UsuarioAt As ToolStripStatusLabel
+    Friend WithEvents lbl_Frete As Label
+    Friend WithEvents btn_Frete As Button
+End Class

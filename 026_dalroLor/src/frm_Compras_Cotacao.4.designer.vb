@@ -1,0 +1,57 @@
+Partial Class frm_Compras_Cotacao
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txt_VlFrete_Conhecimento As System.Windows.Forms.TextBox
+    Friend WithEvents txt_AliquotaICMS_Conhecimento_Frete As System.Windows.Forms.TextBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents btn_Finalizar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_CancelaOP As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Gerar_Ordem_Compra As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents ed_VlBase_ICMS_Subst As System.Windows.Forms.TextBox
+    Friend WithEvents pnl_Principal As System.Windows.Forms.Panel
+    Friend WithEvents Panel19 As System.Windows.Forms.Panel
+    Friend WithEvents Panel18 As System.Windows.Forms.Panel
+    Friend WithEvents Panel17 As System.Windows.Forms.Panel
+    Friend WithEvents Panel16 As System.Windows.Forms.Panel
+    Friend WithEvents Panel15 As System.Windows.Forms.Panel
+    Friend WithEvents Panel14 As System.Windows.Forms.Panel
+    Friend WithEvents Panel13 As System.Windows.Forms.Panel
+    Friend WithEvents Panel12 As System.Windows.Forms.Panel
+    Friend WithEvents Panel11 As System.Windows.Forms.Panel
+    Friend WithEvents Panel10 As System.Windows.Forms.Panel
+    Friend WithEvents Panel9 As System.Windows.Forms.Panel
+    Friend WithEvents Panel8 As System.Windows.Forms.Panel
+    Friend WithEvents Panel7 As System.Windows.Forms.Panel
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents lay_Produto As System.Windows.Forms.Panel
+    Friend WithEvents ed_DtAutorizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_DtAutorizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Autorizou As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_Usuario_Autorizou As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_DtReprovacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_DtReprovacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Reprovacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_Usuario_Reprovacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents btn_Autorizar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Reprovar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Imprimir As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents btn_Imprimir_LeiautePadrao As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_ImprimirLeiaute2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_ImprimirLeiaute3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lkb_Filial As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkb_Moeda As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkb_Carteira As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkb_Forma_Pagamento As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkb_Solicitacao As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkb_Fornecedor As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkb_Prazo_Entrega As System.Windows.Forms.LinkLabel
+    Friend WithEvents btn_Importar_Doc As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Panel112 As System.Windows.Forms.Panel
+    Friend WithEvents Label111 As System.Windows.Forms.Label
+End Class

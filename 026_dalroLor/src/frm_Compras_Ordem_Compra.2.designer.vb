@@ -1,0 +1,49 @@
+Partial Class frm_Compras_Ordem_Compra
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txt_VlFrete_NF As System.Windows.Forms.TextBox
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents txt_Impostos As System.Windows.Forms.TextBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents txt_Atencao As System.Windows.Forms.TextBox
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents lbl_Status As System.Windows.Forms.Label
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents ed_Status As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_PrEntrega As System.Windows.Forms.Label
+    Friend WithEvents btn_PrEntrega As System.Windows.Forms.Button
+    Friend WithEvents txt_PrEntrega As System.Windows.Forms.TextBox
+    Friend WithEvents txt_Referente As System.Windows.Forms.TextBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents txt_Comprador As System.Windows.Forms.TextBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents txt_Solicitante As System.Windows.Forms.TextBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents btn_Copiar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Importar_Dados As System.Windows.Forms.ToolStripButton
+    Friend WithEvents lbl_Fornecedor_Cotacao As System.Windows.Forms.Label
+    Friend WithEvents btn_Cotacao As System.Windows.Forms.Button
+    Friend WithEvents txt_Cotacao As System.Windows.Forms.TextBox
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Autorizar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Reprovar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents lbl_Motivo_Reprovado As System.Windows.Forms.Label
+    Friend WithEvents lbl_Frete As System.Windows.Forms.Label
+    Friend WithEvents btn_Frete As System.Windows.Forms.Button
+    Friend WithEvents txt_Frete As System.Windows.Forms.TextBox
+    Friend WithEvents txt_DtRecebimento As System.Windows.Forms.TextBox
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents stb_Usuarios As System.Windows.Forms.StatusStrip
+    Friend WithEvents ed_DtCadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_DtCadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Cadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_Usuario As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_DtAtualizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_DtAtualizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Atualizou As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_UsuarioAt As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents txt_Codigo As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Cod As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,56 @@
+Partial Class frm_Compras_Ordem_Compra
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txt_Veciulo_Digitado As TextBox
+    Friend WithEvents txt_Transportador_Digitado As TextBox
+    Friend WithEvents Label29 As Label
+    Friend WithEvents txt_VlDesconto As TextBox
+    Friend WithEvents Panel27 As Panel
+    Friend WithEvents Panel26 As Panel
+    Friend WithEvents Panel25 As Panel
+    Friend WithEvents Panel24 As Panel
+    Friend WithEvents Panel23 As Panel
+    Friend WithEvents Panel22 As Panel
+    Friend WithEvents Panel21 As Panel
+    Friend WithEvents Panel20 As Panel
+    Friend WithEvents Panel19 As Panel
+    Friend WithEvents Panel18 As Panel
+    Friend WithEvents Panel17 As Panel
+    Friend WithEvents Panel16 As Panel
+    Friend WithEvents Panel15 As Panel
+    Friend WithEvents Panel14 As Panel
+    Friend WithEvents Panel13 As Panel
+    Friend WithEvents Panel12 As Panel
+    Friend WithEvents Panel11 As Panel
+    Friend WithEvents Panel10 As Panel
+    Friend WithEvents Panel9 As Panel
+    Friend WithEvents Panel8 As Panel
+    Friend WithEvents Panel7 As Panel
+    Friend WithEvents Panel6 As Panel
+    Friend WithEvents Panel5 As Panel
+    Friend WithEvents Panel4 As Panel
+    Friend WithEvents Panel3 As Panel
+    Friend WithEvents Panel2 As Panel
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents lay_Produto As Panel
+    Friend WithEvents Panel30 As Panel
+    Friend WithEvents txt_Motorista As TextBox
+    Friend WithEvents btn_Motorista As Button
+    Friend WithEvents txt_Motorista_Digitado As TextBox
+    Friend WithEvents Panel29 As Panel
+    Friend WithEvents txt_Veiculo_Tres As TextBox
+    Friend WithEvents btn_Veiculo_Tres As Button
+    Friend WithEvents Label33 As Label
+    Friend WithEvents txt_Veiculo_Tres_Digitado As TextBox
+    Friend WithEvents Panel28 As Panel
+    Friend WithEvents txt_Veiculo_Dois As TextBox
+    Friend WithEvents btn_Veiculo_Dois As Button
+    Friend WithEvents Label32 As Label
+    Friend WithEvents txt_Veiculo_Dois_Digitado As TextBox
+    Friend WithEvents btn_Custos As ToolStripButton
+    Friend WithEvents lkb_Fornecedor As LinkLabel
+    Friend WithEvents lkb_Filial As LinkLabel
+    Friend WithEvents lkb_Carteira As LinkLabel
+    Friend WithEvents lkb_Forma_Pagamento As LinkLabel
+    Friend WithEvents lkb_Prazo_Entrega As LinkLabel
+End Class

@@ -1,0 +1,55 @@
+Partial Class frm_Compras_Ordem_Compra_Itens
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ed_VlICMS_Frete As System.Windows.Forms.TextBox
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents ed_VlCofins_Frete As System.Windows.Forms.TextBox
+    Friend WithEvents txt_AliquotaICMS_ST As System.Windows.Forms.TextBox
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents lkb_Conta_Gerencial As System.Windows.Forms.LinkLabel
+    Friend WithEvents lbl_Conta_Gerencial As System.Windows.Forms.Label
+    Friend WithEvents btn_Conta_Gerencial As System.Windows.Forms.Button
+    Friend WithEvents txt_Conta_Gerencial As System.Windows.Forms.TextBox
+    Friend WithEvents btn_TabelaPreco As System.Windows.Forms.Button
+    Friend WithEvents lbl_VlUnitario_Convertido As System.Windows.Forms.Label
+    Friend WithEvents lbl_NrQuantidade_Convertida As System.Windows.Forms.Label
+    Friend WithEvents txt_Unidade_Conversao As System.Windows.Forms.TextBox
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents btn_Unidade_Conversao As System.Windows.Forms.Button
+    Friend WithEvents lbl_Unidade_Conversao As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents ed_VlTotal_Geral As System.Windows.Forms.TextBox
+    Friend WithEvents txt_VlDesconto As System.Windows.Forms.TextBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents txt_PrDesconto As System.Windows.Forms.TextBox
+    Friend WithEvents txt_DtEntrega As System.Windows.Forms.TextBox
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents txt_CME As System.Windows.Forms.TextBox
+    Friend WithEvents btn_CME As System.Windows.Forms.Button
+    Friend WithEvents lbl_CME As System.Windows.Forms.Label
+    Friend WithEvents lkb_CME As System.Windows.Forms.LinkLabel
+    Friend WithEvents lbl_CST As System.Windows.Forms.Label
+    Friend WithEvents pnl_Unidade_Conversao As System.Windows.Forms.Panel
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents pnl_Natureza As System.Windows.Forms.Panel
+    Friend WithEvents pnl_Centro_Custo As System.Windows.Forms.Panel
+    Friend WithEvents pnl_Produto As System.Windows.Forms.Panel
+    Friend WithEvents pnl_Item As System.Windows.Forms.Panel
+    Friend WithEvents pnl_Obs As System.Windows.Forms.Panel
+    Friend WithEvents pnl_Vl_Custo As System.Windows.Forms.Panel
+    Friend WithEvents pnl_Vl_Cofins As System.Windows.Forms.Panel
+    Friend WithEvents pnl_Vl_Pis As System.Windows.Forms.Panel
+    Friend WithEvents pnl_Pr_Cofins As System.Windows.Forms.Panel
+    Friend WithEvents pnl_Pr_Pis As System.Windows.Forms.Panel
+    Friend WithEvents pnl_Aliquota_IPI As System.Windows.Forms.Panel
+    Friend WithEvents pnl_Pr_Desconto As System.Windows.Forms.Panel
+    Friend WithEvents pnl_VL_Desconto As Panel
+    Friend WithEvents pnl_Pr_Reducao As System.Windows.Forms.Panel
+    Friend WithEvents pnl_Vl_Subst_Tributaria As System.Windows.Forms.Panel
+    Friend WithEvents pnl_Dt_Entrega As System.Windows.Forms.Panel
+    Friend WithEvents pnl_Pr_Margem_ST As System.Windows.Forms.Panel
+    Friend WithEvents pnl_Aliquota_ICMS_ST As System.Windows.Forms.Panel
+    Friend WithEvents pnl_Aliquota_ICMS As Panel
+    Friend WithEvents pnl_Vl_Total_Item_Moeda As Panel
+End Class

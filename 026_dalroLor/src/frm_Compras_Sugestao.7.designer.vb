@@ -1,0 +1,64 @@
+Partial Class frm_Compras_Sugestao
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txt_Fornecedor_Principal As System.Windows.Forms.TextBox
+    Friend WithEvents lab_Fornecedor_Principal As System.Windows.Forms.Label
+    Friend WithEvents btn_Fornecedor_Principal As System.Windows.Forms.Button
+    Friend WithEvents lbl_Fornecedor_Principal As System.Windows.Forms.Label
+    Friend WithEvents btn_Todos As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Nenhum As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents cmb_ValidarOutrasNF As System.Windows.Forms.ComboBox
+    Friend WithEvents cmb_ExibirSugestaoZerada As System.Windows.Forms.ComboBox
+    Friend WithEvents labelExibirSugestaoZerada As System.Windows.Forms.Label
+    Friend WithEvents CD_ID As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents X_GERAR As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents CD_MATERIAL As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_MATERIAL As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_ULTIMA_COMPRA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_CUSTO_REPOSICAO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DT_ULTIMA_COMPRA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_FORNECEDOR As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_MEDIA_MESES_GERAR_ESTOQUE_MINIMO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_ESTOQUE_DISPONIVEL As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_ESTOQUE_MINIMO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_ESTOQUE_MAXIMO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_QUANTIDADE_VENDA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_QUANTIDADE_SUGESTAO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents lab_SaidasProducao As System.Windows.Forms.Label
+    Friend WithEvents cmb_SaidasProducao As System.Windows.Forms.ComboBox
+    Friend WithEvents lab_SaidasFracionadas As System.Windows.Forms.Label
+    Friend WithEvents cmb_SaidasFracionadas As System.Windows.Forms.ComboBox
+    Friend WithEvents lab_Requisicao_Saida As System.Windows.Forms.Label
+    Friend WithEvents cmb_Requisicao_Saida As System.Windows.Forms.ComboBox
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents txt_Carteira As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Carteira As System.Windows.Forms.Button
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents txt_FrPagto As System.Windows.Forms.TextBox
+    Friend WithEvents btn_FrPagto As System.Windows.Forms.Button
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents txt_Fornecedor As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Fornecedor As System.Windows.Forms.Button
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TableLayoutPanel2 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents tab_Historico As System.Windows.Forms.TabControl
+    Friend WithEvents tab_Faturamento As System.Windows.Forms.TabPage
+    Friend WithEvents dgv_Vendas As System.Windows.Forms.DataGridView
+    Friend WithEvents CD_EMPRESA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_FILIAL As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_LANCAMENTO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DT_EMISSAO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_DOCUMENTO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_CLIENTE As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_QUANIDADE As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_UNITARIO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_DESCONTO_ITEM As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_TOTAL_ITEM_NF As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_TOTAL_LIQUIDO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents tab_OutrasNF As System.Windows.Forms.TabPage
+    Friend WithEvents dgv_OutrasNF As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridViewTextBoxColumn3 As System.Windows.Forms.DataGridViewTextBoxColumn
+
+End Class

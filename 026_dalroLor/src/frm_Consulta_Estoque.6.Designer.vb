@@ -1,0 +1,57 @@
+Partial Class frm_Consulta_Estoque
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents BindingNavigatorCountItem As ToolStripLabel
+    Friend WithEvents BindingNavigatorMoveFirstItem As ToolStripButton
+    Friend WithEvents BindingNavigatorMovePreviousItem As ToolStripButton
+    Friend WithEvents BindingNavigatorSeparator As ToolStripSeparator
+    Friend WithEvents BindingNavigatorPositionItem As ToolStripTextBox
+    Friend WithEvents BindingNavigatorSeparator1 As ToolStripSeparator
+    Friend WithEvents BindingNavigatorMoveNextItem As ToolStripButton
+    Friend WithEvents BindingNavigatorMoveLastItem As ToolStripButton
+    Friend WithEvents BindingNavigatorSeparator2 As ToolStripSeparator
+    Friend WithEvents nav_Bar As BindingNavigator
+    Friend WithEvents ToolStripLabel1 As ToolStripLabel
+    Friend WithEvents btn_Ajuda As ToolStripButton
+    Friend WithEvents btn_Pesquisar As ToolStripButton
+    Friend WithEvents btn_Limpar As ToolStripButton
+    Friend WithEvents separador1 As ToolStripSeparator
+    Friend WithEvents ToolStripButton1 As ToolStripButton
+    Friend WithEvents ToolStripButton2 As ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+    Friend WithEvents ToolStripTextBox1 As ToolStripTextBox
+    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
+    Friend WithEvents ToolStripButton3 As ToolStripButton
+    Friend WithEvents ToolStripButton4 As ToolStripButton
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents btn_Sair As ToolStripButton
+    Friend WithEvents separador4 As ToolStripSeparator
+    Friend WithEvents lbl_Filial As Label
+    Friend WithEvents btn_Filial As Button
+    Friend WithEvents Label4 As Label
+    Friend WithEvents txt_Filial As TextBox
+    Friend WithEvents tab_Estoque As TabPage
+    Friend WithEvents tab_Principal As TabControl
+    Friend WithEvents lbl_Produto As Label
+    Friend WithEvents Label2 As Label
+    Friend WithEvents txt_Produto As TextBox
+    Friend WithEvents btn_Produto As Button
+    Friend WithEvents txt_CodBarras As TextBox
+    Friend WithEvents Label10 As Label
+    Friend WithEvents txt_CodIdentificacao As TextBox
+    Friend WithEvents Label20 As Label
+    Friend WithEvents btn_Cotacao_Compra As ToolStripButton
+    Friend WithEvents tab_Genericos As TabPage
+    Friend WithEvents dgv_Genericos As DataGridView
+    Friend WithEvents tab_Series As TabPage
+    Friend WithEvents dgv_Series As DataGridView
+    Friend WithEvents tab_Lotes As TabPage
+    Friend WithEvents dgv_Lotes As DataGridView
+    Friend WithEvents txt_Marca As TextBox
+    Friend WithEvents lab_Marca As Label
+    Friend WithEvents btn_Marca As Button
+    Friend WithEvents lbl_Marca As Label
+    Friend WithEvents lbl_SubGrupo As Label
+    Friend WithEvents btn_SubGrupo As Button
+    Friend WithEvents lab_SubGrupo As Label
+End Class

@@ -1,0 +1,52 @@
+Partial Class frm_Consulta_Estoque
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txt_SubGrupo As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Grupo As System.Windows.Forms.Label
+    Friend WithEvents btn_Grupo As System.Windows.Forms.Button
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents txt_Grupo As System.Windows.Forms.TextBox
+    Friend WithEvents txt_Nome_Produto As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Empresa As System.Windows.Forms.Label
+    Friend WithEvents btn_Empresa As System.Windows.Forms.Button
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents txt_Empresa As System.Windows.Forms.TextBox
+    Friend WithEvents dgv_Estoque_Totais As System.Windows.Forms.DataGridView
+    Friend WithEvents dgv_Estoque As System.Windows.Forms.DataGridView
+    Friend WithEvents dgv_Caracteristicas As System.Windows.Forms.DataGridView
+    Friend WithEvents DS_OBS As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents txt_NrCod_Inteligente As System.Windows.Forms.TextBox
+    Friend WithEvents Label60 As System.Windows.Forms.Label
+    Friend WithEvents tab_Localizacao_Estoque As System.Windows.Forms.TabPage
+    Friend WithEvents dgv_Localizacao_Estoque_Filial As System.Windows.Forms.DataGridView
+    Friend WithEvents tab_Codigo_Identificacao As System.Windows.Forms.TabPage
+    Friend WithEvents dgv_Codigos_Identificacao As System.Windows.Forms.DataGridView
+    Friend WithEvents CD_ID_CODIGO_IDENTIFICACAO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_ITEM_CODIGO_IDENTIFICACAO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_MATERIAL_CODIGO_IDENTIFICACAO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_MATERIAL_CODIGO_IDENTIFICACAO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_IDENTIFICACAO_CODIGO_IDENTIFICACAO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_LOCALIZACAO_LOCALIZACAO_ESTOQUE_FILIAL As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_ITEM_LOCALIZACAO_ESTOQUE_FILIAL As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_MATERIAL_LOCALIZACAO_ESTOQUE_FILIAL As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_MATERIAL_LOCALIZACAO_ESTOQUE_FILIAL As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_LOCALIZACAO_LOCALIZACAO_ESTOQUE_FILIAL As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_CORREDOR_LOCALIZACAO_ESTOQUE_FILIAL As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_ESTANTE_LOCALIZACAO_ESTOQUE_FILIAL As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_LADO_LOCALIZACAO_ESTOQUE_FILIAL As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_BOX_LOCALIZACAO_ESTOQUE_FILIAL As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_OBS_LOCALIZACAO_ESTOQUE_FILIAL As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn3 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn4 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_UNIDADE_GENERICO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_CUSTO_MEDIO_SIMILAR As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_MINIMO_VENDA_SIMILARES As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_VENDA_SIMILARES As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_ESTOQUE_SIMILAR As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_ESTOQUE_RESERVADO_SIMILAR As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_QUANTIDADE_ORDEM_COMPRA_SIMILAR As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_QUANTIDADE_ORDEM_PRODUCAO_CONSUMO_SIMILAR As System.Windows.Forms.DataGridViewTextBoxColumn
+End Class

@@ -1,0 +1,57 @@
+Partial Class frm_Consulta_Estoque
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents NR_QUANTIDADE_ORDEM_PRODUCAO_PRODUZIDO_SIMILAR As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_QUANTIDADE_PEDIDOS_SIMILAR As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_QUANTIDADE_PRE_VENDA_SIMILAR As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_ESTOQUE_DISPONIVEL_SIMILAR As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents txt_Localizacao_Estoque_Cadastro As System.Windows.Forms.TextBox
+    Friend WithEvents lab_Localizacao_Estoque_Cadastro As System.Windows.Forms.Label
+    Friend WithEvents btn_Localizacao_Estoque_Cadastro As System.Windows.Forms.Button
+    Friend WithEvents lbl_Localizacao_Estoque_Cadastro As System.Windows.Forms.Label
+    Friend WithEvents txt_Localizacao_Estoque As System.Windows.Forms.TextBox
+    Friend WithEvents Label55 As System.Windows.Forms.Label
+    Friend WithEvents txt_Lado As System.Windows.Forms.TextBox
+    Friend WithEvents lab_Box As System.Windows.Forms.Label
+    Friend WithEvents txt_Box As System.Windows.Forms.TextBox
+    Friend WithEvents lab_Lado As System.Windows.Forms.Label
+    Friend WithEvents lab_Estante As System.Windows.Forms.Label
+    Friend WithEvents txt_Estante As System.Windows.Forms.TextBox
+    Friend WithEvents lab_Corredor As System.Windows.Forms.Label
+    Friend WithEvents txt_Corredor As System.Windows.Forms.TextBox
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Imprimir As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents btn_Imprimir_Selecionados As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Imprimir_Pesquisados As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tab_Almoxarifado As System.Windows.Forms.TabPage
+    Friend WithEvents dgv_Almoxarifado As System.Windows.Forms.DataGridView
+    Friend WithEvents lbl_VlSaldo_Almoxarifado As System.Windows.Forms.Label
+    Friend WithEvents CD_FILIAL_ALMOXARIFADO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_ALMOXARIFADO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_ALMOXARIFADO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_ESTOQUE_ALMOXARIFADO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents tab_Tabela_Preco As System.Windows.Forms.TabPage
+    Friend WithEvents dgv_Tabela_Preco As System.Windows.Forms.DataGridView
+    Friend WithEvents lbl_Caracteristica_Produto As System.Windows.Forms.Label
+    Friend WithEvents tab_Foto_Produto As System.Windows.Forms.TabPage
+    Friend WithEvents dgv_Pesquisa_Foto As System.Windows.Forms.DataGridView
+    Friend WithEvents pic_Produto As System.Windows.Forms.PictureBox
+    Friend WithEvents CD_LOTE As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_LOTE As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DT_FABRICACAO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DT_VENCIMENTO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_MINIMO_VENDA_LOTE As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_LOTE_ORIGINAL As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_FORNECEDOR As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_VENDA_LOTE As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_ESTOQUE_LOTE As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_QUANTIDADE_REQUISICAO_LOTE As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_QUANTIDADE_PEDIDOS_LOTE As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_QUANTIDADE_ORCAMENTOS_LOTE As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_ESTOQUE_TOTAL_LOTE As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_SAFRA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_SAFRA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_ESPECIE As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_PENEIRA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_CERTIFICADO As System.Windows.Forms.DataGridViewTextBoxColumn
+End Class

@@ -1,0 +1,54 @@
+Partial Class frm_Contratos_Gestao
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents bar_Menu As System.Windows.Forms.ToolStrip
+    Friend WithEvents btn_Novo As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Editar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Excluir As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Pesquisar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Salvar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Cancelar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Ajuda As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Informacao As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Sair As System.Windows.Forms.ToolStripButton
+    Friend WithEvents stb_Usuarios As System.Windows.Forms.StatusStrip
+    Friend WithEvents ed_DtCadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_DtCadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Cadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_Usuario As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_DtAtualizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_DtAtualizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Atualizou As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_UsuarioAt As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents btn_Historico_Alteracoes As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Detalhamento As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents btn_Detalhamento_Indices As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Detalhamento_Valores_Fixos As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Detalhamento_Valores_Variaveis As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Detalhamento_Gerar_NF As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Imprimir As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents btn_Imprimir_Mod1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Imprimir_Mod2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Gerar_OS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Importar_Doc As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Detalhamento_Equipamentos As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Copiar As ToolStripButton
+    Friend WithEvents btn_Nota As ToolStripButton
+    Friend WithEvents btn_NotasFaturadas_Contrato As ToolStripMenuItem
+    Friend WithEvents btn_Imprimir_Mod3 As ToolStripMenuItem
+    Friend WithEvents btn_Imprimir_Mod4 As ToolStripMenuItem
+    Friend WithEvents btn_Termos_Aditivos As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As ToolStripSeparator
+    Friend WithEvents btn_GerarProjecaoFinanceira As ToolStripMenuItem
+    Friend WithEvents btn_Historico_Contrato As ToolStripMenuItem
+    Friend WithEvents pnl_Principal As Panel
+    Friend WithEvents Panel20 As Panel
+    Friend WithEvents cmb_Ativo As ComboBox
+    Friend WithEvents Label3 As Label
+End Class

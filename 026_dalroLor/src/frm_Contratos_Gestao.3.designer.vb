@@ -1,0 +1,52 @@
+Partial Class frm_Contratos_Gestao
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Panel19 As System.Windows.Forms.Panel
+    Friend WithEvents cmb_Forma_Faturamento As System.Windows.Forms.ComboBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Panel18 As System.Windows.Forms.Panel
+    Friend WithEvents txt_OBS As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Panel17 As System.Windows.Forms.Panel
+    Friend WithEvents txt_Comentarios As System.Windows.Forms.TextBox
+    Friend WithEvents Label62 As System.Windows.Forms.Label
+    Friend WithEvents Panel16 As System.Windows.Forms.Panel
+    Friend WithEvents txt_OBS_Interna As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Panel15 As System.Windows.Forms.Panel
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents txt_Local_Prestacao_Servico As System.Windows.Forms.TextBox
+    Friend WithEvents Panel14 As System.Windows.Forms.Panel
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents txt_VlContrato As System.Windows.Forms.TextBox
+    Friend WithEvents Panel13 As System.Windows.Forms.Panel
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents txt_NrContrato As System.Windows.Forms.TextBox
+    Friend WithEvents Panel12 As System.Windows.Forms.Panel
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents txt_Ano_Reajuste As System.Windows.Forms.TextBox
+    Friend WithEvents Panel11 As System.Windows.Forms.Panel
+    Friend WithEvents cmb_Mes_Reajuste As System.Windows.Forms.ComboBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Panel10 As System.Windows.Forms.Panel
+    Friend WithEvents lab_DtFinal As System.Windows.Forms.Label
+    Friend WithEvents txt_DtFinal As System.Windows.Forms.TextBox
+    Friend WithEvents Panel9 As System.Windows.Forms.Panel
+    Friend WithEvents lab_DtInicial As System.Windows.Forms.Label
+    Friend WithEvents txt_DtInicial As System.Windows.Forms.TextBox
+    Friend WithEvents Panel8 As System.Windows.Forms.Panel
+    Friend WithEvents lbl_Obra As System.Windows.Forms.Label
+    Friend WithEvents txt_Obra As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Obra As System.Windows.Forms.Button
+    Friend WithEvents Panel7 As System.Windows.Forms.Panel
+    Friend WithEvents lkb_Equipamento As System.Windows.Forms.LinkLabel
+    Friend WithEvents lbl_Equipamento As System.Windows.Forms.Label
+    Friend WithEvents txt_Equipamento As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Equipamento As System.Windows.Forms.Button
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents lkb_Forma_Pagamento As System.Windows.Forms.LinkLabel
+    Friend WithEvents lbl_FrPagto As System.Windows.Forms.Label
+    Friend WithEvents btn_FrPagto As System.Windows.Forms.Button
+    Friend WithEvents txt_FrPagto As System.Windows.Forms.TextBox
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+End Class

@@ -1,0 +1,49 @@
+Partial Class frm_Contratos_Gestao
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lkb_Carteira As System.Windows.Forms.LinkLabel
+    Friend WithEvents lbl_Carteira As System.Windows.Forms.Label
+    Friend WithEvents btn_Carteira As System.Windows.Forms.Button
+    Friend WithEvents txt_Carteira As System.Windows.Forms.TextBox
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents lkb_Indice As System.Windows.Forms.LinkLabel
+    Friend WithEvents lbl_Indice As System.Windows.Forms.Label
+    Friend WithEvents btn_Indice As System.Windows.Forms.Button
+    Friend WithEvents txt_Indice As System.Windows.Forms.TextBox
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents lkb_Servico As System.Windows.Forms.LinkLabel
+    Friend WithEvents lbl_Servico As System.Windows.Forms.Label
+    Friend WithEvents btn_Servico As System.Windows.Forms.Button
+    Friend WithEvents txt_Servico As System.Windows.Forms.TextBox
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents lkb_Entidade As System.Windows.Forms.LinkLabel
+    Friend WithEvents lbl_Entidade As System.Windows.Forms.Label
+    Friend WithEvents btn_Entidade As System.Windows.Forms.Button
+    Friend WithEvents txt_Entidade As System.Windows.Forms.TextBox
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents txt_Codigo As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Cod As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents ehtFuncionario As System.Windows.Forms.Integration.ElementHost
+    Friend WithEvents btn_Horas_Contrato As ToolStripMenuItem
+    Friend WithEvents Panel21 As Panel
+    Friend WithEvents lblCidade As Label
+    Friend WithEvents btnServico As Button
+    Friend WithEvents txtCodigoCidade As TextBox
+    Friend WithEvents Label4 As Label
+    Friend WithEvents lbl_tabelaContabil As Label
+    Friend WithEvents btn_tabelaContabil As Button
+    Friend WithEvents txt_tabelaContabil As TextBox
+    Friend WithEvents lkb_tabelaContabil As LinkLabel
+    Friend WithEvents btn_ProjecaoDesdobramentoCustosReceitas As ToolStripMenuItem
+    Friend WithEvents btnDescontoBonificação As ToolStripMenuItem
+    Friend WithEvents btnMoeda As Button
+    Friend WithEvents txtMoeda As TextBox
+    Friend WithEvents Label7 As Label
+    Friend WithEvents Label10 As Label
+    Friend WithEvents Label13 As Label
+    Friend WithEvents txtValorConvertido As TextBox
+    Friend WithEvents Label14 As Label
+    Friend WithEvents Label15 As Label
+    Friend WithEvents Label90 As Label
+End Class

@@ -1,0 +1,54 @@
+Partial Class frm_Contratos_Gestao_Gerar_Nota_Fiscal
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label40 As System.Windows.Forms.Label
+    Friend WithEvents txt_FrPagto_Entidade As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Carteira_Entidade As System.Windows.Forms.Label
+    Friend WithEvents btn_Carteira_Entidade As System.Windows.Forms.Button
+    Friend WithEvents Label42 As System.Windows.Forms.Label
+    Friend WithEvents txt_Carteira_Entidade As System.Windows.Forms.TextBox
+    Friend WithEvents clb_Periodo As System.Windows.Forms.CheckedListBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents X_Utilizar_Vendedor_Entidade As System.Windows.Forms.CheckBox
+    Friend WithEvents Menu_Contrato As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnu_Visualizar_Contrato_Vinculado As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmb_Forma_Faturamento As System.Windows.Forms.ComboBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Filiais As System.Windows.Forms.Label
+    Friend WithEvents btn_Filial As System.Windows.Forms.Button
+    Friend WithEvents txt_Filial As System.Windows.Forms.TextBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents txt_Mes As System.Windows.Forms.TextBox
+    Friend WithEvents cmbOrigemServico As System.Windows.Forms.ComboBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents txt_DtCompetencia As System.Windows.Forms.TextBox
+    Friend WithEvents Label13 As Label
+    Friend WithEvents cmb_Metodo_Agrupamento As ComboBox
+    Friend WithEvents chkCarteiraFormaPagamentoEntidade As CheckBox
+    Friend WithEvents cbxVencimentoFixoVariavel As ComboBox
+    Friend WithEvents labelVencimentoFixoVariavel As Label
+    Friend WithEvents labelTMelhorDiaVencimento As Label
+    Friend WithEvents txtMelhorDiaVencimento As TextBox
+    Friend WithEvents txtAnoSemFaturamento As TextBox
+    Friend WithEvents Label14 As Label
+    Friend WithEvents X_GERAR As DataGridViewCheckBoxColumn
+    Friend WithEvents CD_ID As DataGridViewTextBoxColumn
+    Friend WithEvents CD_CONTRATO As DataGridViewTextBoxColumn
+    Friend WithEvents CD_ENTIDADE As DataGridViewTextBoxColumn
+    Friend WithEvents DS_ENTIDADE As DataGridViewTextBoxColumn
+    Friend WithEvents DS_FANTASIA As DataGridViewTextBoxColumn
+    Friend WithEvents DS_GRUPO As DataGridViewTextBoxColumn
+    Friend WithEvents NR_MELHOR_DIA As DataGridViewTextBoxColumn
+    Friend WithEvents DT_INICIO As DataGridViewTextBoxColumn
+    Friend WithEvents DT_FIM As DataGridViewTextBoxColumn
+    Friend WithEvents CD_SERVICO As DataGridViewTextBoxColumn
+    Friend WithEvents DS_SERVICO As DataGridViewTextBoxColumn
+    Friend WithEvents CD_LISTA_SERVICO As DataGridViewTextBoxColumn
+    Friend WithEvents DS_OBS As DataGridViewTextBoxColumn
+    Friend WithEvents NR_QUANTIDADE As DataGridViewTextBoxColumn
+    Friend WithEvents VL_UNITARIO As DataGridViewTextBoxColumn
+    Friend WithEvents VL_MATERIAIS As DataGridViewTextBoxColumn
+    Friend WithEvents VL_TOTAL As DataGridViewTextBoxColumn
+    Friend WithEvents VL_CONVERTIDO As DataGridViewTextBoxColumn
+End Class

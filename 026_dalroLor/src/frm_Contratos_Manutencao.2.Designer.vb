@@ -1,0 +1,57 @@
+Partial Class frm_Contratos_Manutencao
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents BindingNavigatorCountItem As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents BindingNavigatorMoveFirstItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorMovePreviousItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BindingNavigatorPositionItem As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents BindingNavigatorSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BindingNavigatorMoveNextItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorMoveLastItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents nav_Bar As System.Windows.Forms.BindingNavigator
+    Friend WithEvents ToolStripLabel1 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents btn_Ajuda As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Limpar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripTextBox1 As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButton3 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton4 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Sair As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Faturar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents mnu_Nota As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnu_Nota_TransmitirNFe As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnl_Principal As System.Windows.Forms.Panel
+    Friend WithEvents tab_Principal As System.Windows.Forms.TabControl
+    Friend WithEvents tab_Notas As System.Windows.Forms.TabPage
+    Friend WithEvents dgv_Nota As System.Windows.Forms.DataGridView
+    Friend WithEvents btn_Pesquisar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Todos As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Nenhum As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_MostraGerarOrdem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents gb_Filtros As System.Windows.Forms.GroupBox
+    Friend WithEvents lbl_Contrato As Label
+    Friend WithEvents Label2 As Label
+    Friend WithEvents btnContrato As Button
+    Friend WithEvents txtContrato As TextBox
+    Friend WithEvents cmb_TipoServico As ComboBox
+    Friend WithEvents gb_Gerar_Ordem_Servico As GroupBox
+    Friend WithEvents btn_Gerar_Ordem_Servico As Button
+    Friend WithEvents lkb_Forma_Pagamento As LinkLabel
+    Friend WithEvents lkb_Carteira As LinkLabel
+    Friend WithEvents lbl_FrPagto As Label
+    Friend WithEvents btn_FrPagto As Button
+    Friend WithEvents txt_FrPagto As TextBox
+    Friend WithEvents lbl_Carteira As Label
+    Friend WithEvents btn_Carteira As Button
+    Friend WithEvents txt_Carteira As TextBox
+    Friend WithEvents Label1 As Label
+End Class

@@ -1,0 +1,53 @@
+Partial Class frm_ControleEntrega
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents lbl_Filial As System.Windows.Forms.Label
+    Friend WithEvents lab_Produto As System.Windows.Forms.Label
+    Friend WithEvents lbl_Cliente As System.Windows.Forms.Label
+    Friend WithEvents btn_Cliente As System.Windows.Forms.Button
+    Friend WithEvents lab_SubGrupo As System.Windows.Forms.Label
+    Friend WithEvents txt_Cliente As System.Windows.Forms.TextBox
+    Friend WithEvents dgv_Pesquisa As System.Windows.Forms.DataGridView
+    Friend WithEvents cmb_FiltroData As System.Windows.Forms.ComboBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents txt_Natureza As System.Windows.Forms.TextBox
+    Friend WithEvents lab_Vendedor As System.Windows.Forms.Label
+    Friend WithEvents btn_Natureza As System.Windows.Forms.Button
+    Friend WithEvents lbl_Natureza As System.Windows.Forms.Label
+    Friend WithEvents txt_Data_Inicial As System.Windows.Forms.TextBox
+    Friend WithEvents txt_Data_Final As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Serie As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents btn_Serie As System.Windows.Forms.Button
+    Friend WithEvents txt_Serie As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents txt_Documento_Final As System.Windows.Forms.TextBox
+    Friend WithEvents txt_Documento_Inicial As System.Windows.Forms.TextBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents cmb_FiltroStatusEntrega As System.Windows.Forms.ComboBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents dgv_Pesquisa_Itens As System.Windows.Forms.DataGridView
+    Friend WithEvents btn_Pesquisar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Ajuda As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Informacao As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Sair As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents bar_Menu As System.Windows.Forms.ToolStrip
+    Friend WithEvents txt_Lancamento As TextBox
+    Friend WithEvents Label8 As Label
+    Friend WithEvents sta_Info As StatusStrip
+    Friend WithEvents st_Pesquisa As ToolStripStatusLabel
+    Friend WithEvents ed_Filial As TextBox
+    Friend WithEvents btn_Filial As Button
+    Friend WithEvents ContextMenuStrip1 As ContextMenuStrip
+    Friend WithEvents EnviarParaCargaToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents EnviarTodosParaCargaToolStripMenuItem As ToolStripMenuItem
+End Class

@@ -1,0 +1,53 @@
+Partial Class frm_Correcao_Apontamentos_Producao
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents bar_Menu As System.Windows.Forms.ToolStrip
+    Friend WithEvents btn_Novo As ToolStripButton
+    Friend WithEvents btn_Editar As ToolStripButton
+    Friend WithEvents btn_Excluir As ToolStripButton
+    Friend WithEvents separador1 As ToolStripSeparator
+    Friend WithEvents btn_Pesquisar As ToolStripButton
+    Friend WithEvents separador2 As ToolStripSeparator
+    Friend WithEvents btn_Salvar As ToolStripButton
+    Friend WithEvents btn_Cancelar As ToolStripButton
+    Friend WithEvents separador3 As ToolStripSeparator
+    Friend WithEvents btn_Ajuda As ToolStripButton
+    Friend WithEvents btn_Informacao As ToolStripButton
+    Friend WithEvents separador4 As ToolStripSeparator
+    Friend WithEvents btn_Sair As ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+    Friend WithEvents btn_Detalhamento As ToolStripDropDownButton
+    Friend WithEvents btn_Detalhamento_Apontamento_Insumos As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents btn_Historico_Alteracoes As ToolStripButton
+    Friend WithEvents stb_Usuarios As StatusStrip
+    Friend WithEvents ed_DtCadastro As ToolStripStatusLabel
+    Friend WithEvents lbl_DtCadastro As ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Cadastro As ToolStripStatusLabel
+    Friend WithEvents lbl_Usuario As ToolStripStatusLabel
+    Friend WithEvents ed_DtAtualizacao As ToolStripStatusLabel
+    Friend WithEvents lbl_DtAtualizacao As ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Atualizou As ToolStripStatusLabel
+    Friend WithEvents lbl_UsuarioAt As ToolStripStatusLabel
+    Friend WithEvents txt_Codigo As TextBox
+    Friend WithEvents Label1 As Label
+    Friend WithEvents lbl_Cod As Label
+    Friend WithEvents txt_DtInicial As TextBox
+    Friend WithEvents Label15 As Label
+    Friend WithEvents txt_DtFinal As TextBox
+    Friend WithEvents Label2 As Label
+    Friend WithEvents Label16 As Label
+    Friend WithEvents lbl_Ordem_Producao As Label
+    Friend WithEvents txt_Ordem_Producao As TextBox
+    Friend WithEvents btn_Ordem_Producao As Button
+    Friend WithEvents Label3 As Label
+    Friend WithEvents lbl_Ordem_Servico As Label
+    Friend WithEvents txt_Ordem_Servico As TextBox
+    Friend WithEvents btn_Ordem_Servico As Button
+    Friend WithEvents lbl_Produto As Label
+    Friend WithEvents btn_Produto As Button
+    Friend WithEvents Label9 As Label
+    Friend WithEvents txt_Produto As TextBox
+End Class

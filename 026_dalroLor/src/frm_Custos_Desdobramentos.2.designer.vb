@@ -1,0 +1,56 @@
+Partial Class frm_Custos_Desdobramentos
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btn_Pesq_ContasReceber As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Pesq_CaixaDiario As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Pesq_Transferencias As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ed_VlTotal As TextBox
+    Friend WithEvents Label11 As Label
+    Friend WithEvents txt_DtPagamento As TextBox
+    Friend WithEvents Label12 As Label
+    Friend WithEvents lbl_Conta_Gerencial As Label
+    Friend WithEvents btn_Conta_Gerencial As Button
+    Friend WithEvents txt_Conta_Gerencial As TextBox
+    Friend WithEvents btn_Pesq_OutrasNotas As ToolStripMenuItem
+    Friend WithEvents btn_Historico_Alteracoes As ToolStripButton
+    Friend WithEvents btn_Pesq_OrdemDeServico As ToolStripMenuItem
+    Friend WithEvents txt_OBS As TextBox
+    Friend WithEvents Label8 As Label
+    Friend WithEvents txt_Veiculo As TextBox
+    Friend WithEvents lbl_Veiculo As Label
+    Friend WithEvents btn_Veiculo As Button
+    Friend WithEvents Label38 As Label
+    Friend WithEvents pnl_Principal As Panel
+    Friend WithEvents stb_Usuarios As StatusStrip
+    Friend WithEvents ed_DtCadastro As ToolStripStatusLabel
+    Friend WithEvents lbl_DtCadastro As ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Cadastro As ToolStripStatusLabel
+    Friend WithEvents lbl_Usuario As ToolStripStatusLabel
+    Friend WithEvents ed_DtAtualizacao As ToolStripStatusLabel
+    Friend WithEvents lbl_DtAtualizacao As ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Atualizou As ToolStripStatusLabel
+    Friend WithEvents lbl_UsuarioAt As ToolStripStatusLabel
+    Friend WithEvents dgv_Detalhamento As DataGridView
+    Friend WithEvents btn_Copiar_Demais_Parcelas As ToolStripButton
+    Friend WithEvents txt_Obra As TextBox
+    Friend WithEvents btn_Obra As Button
+    Friend WithEvents lbl_Obra As Label
+    Friend WithEvents Label26 As Label
+    Friend WithEvents Panel11 As Panel
+    Friend WithEvents Panel10 As Panel
+    Friend WithEvents Panel9 As Panel
+    Friend WithEvents Panel8 As Panel
+    Friend WithEvents Panel7 As Panel
+    Friend WithEvents Panel6 As Panel
+    Friend WithEvents Panel5 As Panel
+    Friend WithEvents Panel12 As Panel
+    Friend WithEvents Panel4 As Panel
+    Friend WithEvents Panel3 As Panel
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents Panel13 As Panel
+    Friend WithEvents Panel2 As Panel
+    Friend WithEvents ToolStripMenuItem1 As ToolStripSeparator
+    Friend WithEvents btn_Pesq_Modelos_de_Rateio As ToolStripMenuItem
+    Friend WithEvents ToolStripDropDownButton1 As ToolStripDropDownButton
+    Friend WithEvents ToolStripMenuItem2 As ToolStripSeparator
+End Class

@@ -1,0 +1,55 @@
+Partial Class frm_Email_Configuracao
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents txt_Porta_Email As System.Windows.Forms.TextBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents txt_SMTP_Email As System.Windows.Forms.TextBox
+    Friend WithEvents gb_Email_Padrao As System.Windows.Forms.GroupBox
+    Friend WithEvents txt_Titulo_Padrao As System.Windows.Forms.TextBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents mnu_Titulo_Padrao As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnu_Titulo_NrDocumento As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Titulo_DtEmissao As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Titulo_VlTotal As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnu_Titulo_Cliente As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Titulo_CNPJCliente As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnu_Titulo_CNPJEmpresa As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Titulo_Empresa As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Titulo_NrTelefone_Empresa As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents txt_Titulo_Padrao_NFSe As System.Windows.Forms.TextBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents txt_Rodape_Email_NFSe As System.Windows.Forms.TextBox
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents txt_Cabecalho_Email_NFSe As System.Windows.Forms.TextBox
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents mnu_Titulo_Serie_NF As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Titulo_Observacoes As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Label14 As Label
+    Friend WithEvents txtCopia As TextBox
+    Friend WithEvents mnuNumeroPedido As ToolStripMenuItem
+    Friend WithEvents mnuCodigoOrdemServico As ToolStripMenuItem
+    Friend WithEvents mnuCodigoOcamento As ToolStripMenuItem
+    Friend WithEvents Label15 As Label
+    Friend WithEvents chb_utilizar_email_padrao As CheckBox
+    Friend WithEvents GroupBox2 As GroupBox
+    Friend WithEvents Label16 As Label
+    Friend WithEvents txtCopiaEmailCobranca As TextBox
+    Friend WithEvents txtTituloEmailCobranca As TextBox
+    Friend WithEvents Label17 As Label
+    Friend WithEvents txtRodapeEmailCobranca As TextBox
+    Friend WithEvents Label18 As Label
+    Friend WithEvents Label20 As Label
+    Friend WithEvents txtContaEmailCobranca As TextBox
+    Friend WithEvents cmbSSLEmailCobranca As ComboBox
+    Friend WithEvents Label23 As Label
+    Friend WithEvents Label24 As Label
+    Friend WithEvents Label25 As Label
+    Friend WithEvents txtEmailCobranca As TextBox
+    Friend WithEvents txtSenhaEmailCobranca As TextBox
+    Friend WithEvents txtPortaEmailCobranca As TextBox
+    Friend WithEvents Label26 As Label
+End Class

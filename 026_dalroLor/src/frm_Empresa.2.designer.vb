@@ -1,0 +1,55 @@
+Partial Class frm_Empresa
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents bar_Menu As System.Windows.Forms.ToolStrip
+    Friend WithEvents btn_Novo As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Editar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Excluir As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Pesquisar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Imprimir As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Salvar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Cancelar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Ajuda As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Informacao As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Sair As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents txt_Empresa As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Cod As System.Windows.Forms.Label
+    Friend WithEvents lbl_Entidade As System.Windows.Forms.Label
+    Friend WithEvents btn_Entidade As System.Windows.Forms.Button
+    Friend WithEvents txt_Entidade As System.Windows.Forms.TextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Ativa As System.Windows.Forms.ComboBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents txt_Empresa_Mivorio As System.Windows.Forms.TextBox
+    Friend WithEvents txt_NrCNPJ As System.Windows.Forms.TextBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Detalhamento As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents btn_FluxogramaDePedidos As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Historico_Alteracoes As System.Windows.Forms.ToolStripButton
+    Friend WithEvents txt_Codigo As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Importar_Doc As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Fluxograma_Situacoes As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnl_Cabecalho As System.Windows.Forms.Panel
+    Friend WithEvents stb_Usuarios As System.Windows.Forms.StatusStrip
+    Friend WithEvents ed_DtCadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_DtCadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Cadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_Usuario As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_DtAtualizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_DtAtualizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Atualizou As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_UsuarioAt As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents btn_Configuracao_Gerar_Contas_Pagar_Imposto_Retidos As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lkb_Entidade As System.Windows.Forms.LinkLabel
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents pnl_Principal As Panel
+    Friend WithEvents Label17 As Label
+    Friend WithEvents lbl_CaminhoImagem As Label
+End Class

@@ -1,0 +1,740 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frm_Entidades_Dependentes
+Inherits System.Windows.Forms.Form
+
+'Descartar substituições de formulário para limpar a lista de componentes.
+<System.Diagnostics.DebuggerNonUserCode()> _
+Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+Try
+If disposing AndAlso components IsNot Nothing Then
+components.Dispose()
+End If
+Finally
+MyBase.Dispose(disposing)
+End Try
+End Sub
+
+'Exigido pelo Windows Form Designer
+Private components As System.ComponentModel.IContainer
+
+'OBSERVAÇÃO: o procedimento a seguir é exigido pelo Windows Form Designer
+'Pode ser modificado usando o Windows Form Designer.  
+'Não o modifique usando o editor de códigos.
+<System.Diagnostics.DebuggerStepThrough()> _
+Private Sub InitializeComponent()
+    Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frm_Entidades_Dependentes))
+    Dim DataGridViewCellStyle1 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+    Dim DataGridViewCellStyle2 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+    Me.bar_Menu = New System.Windows.Forms.ToolStrip()
+    Me.btn_Novo = New System.Windows.Forms.ToolStripButton()
+    Me.btn_Editar = New System.Windows.Forms.ToolStripButton()
+    Me.btn_Excluir = New System.Windows.Forms.ToolStripButton()
+    Me.separador1 = New System.Windows.Forms.ToolStripSeparator()
+    Me.btn_Pesquisar = New System.Windows.Forms.ToolStripButton()
+    Me.btn_Imprimir = New System.Windows.Forms.ToolStripButton()
+    Me.separador2 = New System.Windows.Forms.ToolStripSeparator()
+    Me.btn_Salvar = New System.Windows.Forms.ToolStripButton()
+    Me.btn_Cancelar = New System.Windows.Forms.ToolStripButton()
+    Me.separador3 = New System.Windows.Forms.ToolStripSeparator()
+    Me.btn_Ajuda = New System.Windows.Forms.ToolStripButton()
+    Me.btn_Informacao = New System.Windows.Forms.ToolStripButton()
+    Me.separador4 = New System.Windows.Forms.ToolStripSeparator()
+    Me.btn_Sair = New System.Windows.Forms.ToolStripButton()
+    Me.Loading = New MRG.Controls.UI.LoadingCircleToolStripMenuItem()
+    Me.btn_Historico_Alteracoes = New System.Windows.Forms.ToolStripButton()
+    Me.GroupBox1 = New System.Windows.Forms.GroupBox()
+    Me.lbl_ID = New System.Windows.Forms.Label()
+    Me.ed_NrCNPJ = New System.Windows.Forms.TextBox()
+    Me.Label6 = New System.Windows.Forms.Label()
+    Me.lbl_Fornecedor = New System.Windows.Forms.Label()
+    Me.Label7 = New System.Windows.Forms.Label()
+    Me.ed_Entidade = New System.Windows.Forms.TextBox()
+    Me.Label1 = New System.Windows.Forms.Label()
+    Me.GroupBox2 = New System.Windows.Forms.GroupBox()
+    Me.Label56 = New System.Windows.Forms.Label()
+    Me.cmb_Sexo = New System.Windows.Forms.ComboBox()
+    Me.Label2 = New System.Windows.Forms.Label()
+    Me.txt_Parentesco = New System.Windows.Forms.TextBox()
+    Me.stb_Usuarios = New System.Windows.Forms.StatusStrip()
+    Me.ed_DtCadastro = New System.Windows.Forms.ToolStripStatusLabel()
+    Me.lbl_DtCadastro = New System.Windows.Forms.ToolStripStatusLabel()
+    Me.ed_Usuario_Cadastro = New System.Windows.Forms.ToolStripStatusLabel()
+    Me.lbl_Usuario = New System.Windows.Forms.ToolStripStatusLabel()
+    Me.ed_DtAtualizacao = New System.Windows.Forms.ToolStripStatusLabel()
+    Me.lbl_DtAtualizacao = New System.Windows.Forms.ToolStripStatusLabel()
+    Me.ed_Usuario_Atualizou = New System.Windows.Forms.ToolStripStatusLabel()
+    Me.lbl_UsuarioAt = New System.Windows.Forms.ToolStripStatusLabel()
+    Me.Label5 = New System.Windows.Forms.Label()
+    Me.txt_Nome = New System.Windows.Forms.TextBox()
+    Me.Label10 = New System.Windows.Forms.Label()
+    Me.txt_DtNascimento = New System.Windows.Forms.TextBox()
+    Me.Label4 = New System.Windows.Forms.Label()
+    Me.txt_NrCPF = New System.Windows.Forms.TextBox()
+    Me.ed_Item = New System.Windows.Forms.TextBox()
+    Me.Label3 = New System.Windows.Forms.Label()
+    Me.GroupBox3 = New System.Windows.Forms.GroupBox()
+    Me.StatusStrip1 = New System.Windows.Forms.StatusStrip()
+    Me.st_Status = New System.Windows.Forms.ToolStripStatusLabel()
+    Me.Label18 = New System.Windows.Forms.Label()
+    Me.ed_TotalQuantidade = New System.Windows.Forms.TextBox()
+    Me.dgv_Detalhamento = New System.Windows.Forms.DataGridView()
+    Me.CD_ITEM = New System.Windows.Forms.DataGridViewTextBoxColumn()
+    Me.DS_NOME = New System.Windows.Forms.DataGridViewTextBoxColumn()
+    Me.NR_CPF = New System.Windows.Forms.DataGridViewTextBoxColumn()
+    Me.DT_NASCIMENTO = New System.Windows.Forms.DataGridViewTextBoxColumn()
+    Me.DS_PARENTESCO = New System.Windows.Forms.DataGridViewTextBoxColumn()
+    Me.bar_Menu.SuspendLayout()
+    Me.GroupBox1.SuspendLayout()
+    Me.GroupBox2.SuspendLayout()
+    Me.stb_Usuarios.SuspendLayout()
+    Me.GroupBox3.SuspendLayout()
+    Me.StatusStrip1.SuspendLayout()
+    CType(Me.dgv_Detalhamento, System.ComponentModel.ISupportInitialize).BeginInit()
+    Me.SuspendLayout()
+    '
+    'bar_Menu
+    '
+    Me.bar_Menu.BackColor = System.Drawing.SystemColors.ButtonFace
+    Me.bar_Menu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.btn_Novo, Me.btn_Editar, Me.btn_Excluir, Me.separador1, Me.btn_Pesquisar, Me.btn_Imprimir, Me.separador2, Me.btn_Salvar, Me.btn_Cancelar, Me.separador3, Me.btn_Ajuda, Me.btn_Informacao, Me.separador4, Me.btn_Sair, Me.Loading, Me.btn_Historico_Alteracoes})
+    Me.bar_Menu.LayoutStyle = System.Windows.Forms.ToolStripLayoutStyle.HorizontalStackWithOverflow
+    Me.bar_Menu.Location = New System.Drawing.Point(0, 0)
+    Me.bar_Menu.Name = "bar_Menu"
+    Me.bar_Menu.RenderMode = System.Windows.Forms.ToolStripRenderMode.System
+    Me.bar_Menu.Size = New System.Drawing.Size(781, 25)
+    Me.bar_Menu.TabIndex = 0
+    '
+    'btn_Novo
+    '
+    Me.btn_Novo.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+    Me.btn_Novo.Image = CType(resources.GetObject("btn_Novo.Image"), System.Drawing.Image)
+    Me.btn_Novo.ImageTransparentColor = System.Drawing.Color.Magenta
+    Me.btn_Novo.Name = "btn_Novo"
+    Me.btn_Novo.Size = New System.Drawing.Size(23, 22)
+    '
+    'btn_Editar
+    '
+    Me.btn_Editar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+    Me.btn_Editar.Image = CType(resources.GetObject("btn_Editar.Image"), System.Drawing.Image)
+    Me.btn_Editar.ImageTransparentColor = System.Drawing.Color.Magenta
+    Me.btn_Editar.Name = "btn_Editar"
+    Me.btn_Editar.Size = New System.Drawing.Size(23, 22)
+    '
+    'btn_Excluir
+    '
+    Me.btn_Excluir.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+    Me.btn_Excluir.Image = CType(resources.GetObject("btn_Excluir.Image"), System.Drawing.Image)
+    Me.btn_Excluir.ImageTransparentColor = System.Drawing.Color.Magenta
+    Me.btn_Excluir.Name = "btn_Excluir"
+    Me.btn_Excluir.Size = New System.Drawing.Size(23, 22)
+    '
+    'separador1
+    '
+    Me.separador1.Name = "separador1"
+    Me.separador1.Size = New System.Drawing.Size(6, 25)
+    '
+    'btn_Pesquisar
+    '
+    Me.btn_Pesquisar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+    Me.btn_Pesquisar.Image = CType(resources.GetObject("btn_Pesquisar.Image"), System.Drawing.Image)
+    Me.btn_Pesquisar.ImageTransparentColor = System.Drawing.Color.Magenta
+    Me.btn_Pesquisar.Name = "btn_Pesquisar"
+    Me.btn_Pesquisar.Size = New System.Drawing.Size(23, 22)
+    Me.btn_Pesquisar.Visible = False
+    '
+    'btn_Imprimir
+    '
+    Me.btn_Imprimir.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+    Me.btn_Imprimir.Image = CType(resources.GetObject("btn_Imprimir.Image"), System.Drawing.Image)
+    Me.btn_Imprimir.ImageTransparentColor = System.Drawing.Color.Magenta
+    Me.btn_Imprimir.Name = "btn_Imprimir"
+    Me.btn_Imprimir.Size = New System.Drawing.Size(23, 22)
+    '
+    'separador2
+    '
+    Me.separador2.Name = "separador2"
+    Me.separador2.Size = New System.Drawing.Size(6, 25)
+    '
+    'btn_Salvar
+    '
+    Me.btn_Salvar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+    Me.btn_Salvar.Image = CType(resources.GetObject("btn_Salvar.Image"), System.Drawing.Image)
+    Me.btn_Salvar.ImageTransparentColor = System.Drawing.Color.Magenta
+    Me.btn_Salvar.Name = "btn_Salvar"
+    Me.btn_Salvar.Size = New System.Drawing.Size(23, 22)
+    '
+    'btn_Cancelar
+    '
+    Me.btn_Cancelar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+    Me.btn_Cancelar.Image = CType(resources.GetObject("btn_Cancelar.Image"), System.Drawing.Image)
+    Me.btn_Cancelar.ImageTransparentColor = System.Drawing.Color.Magenta
+    Me.btn_Cancelar.Name = "btn_Cancelar"
+    Me.btn_Cancelar.Size = New System.Drawing.Size(23, 22)
+    '
+    'separador3
+    '
+    Me.separador3.Name = "separador3"
+    Me.separador3.Size = New System.Drawing.Size(6, 25)
+    '
+    'btn_Ajuda
+    '
+    Me.btn_Ajuda.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+    Me.btn_Ajuda.Image = CType(resources.GetObject("btn_Ajuda.Image"), System.Drawing.Image)
+    Me.btn_Ajuda.ImageTransparentColor = System.Drawing.Color.Magenta
+    Me.btn_Ajuda.Name = "btn_Ajuda"
+    Me.btn_Ajuda.Size = New System.Drawing.Size(23, 22)
+    '
+    'btn_Informacao
+    '
+    Me.btn_Informacao.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+    Me.btn_Informacao.Image = CType(resources.GetObject("btn_Informacao.Image"), System.Drawing.Image)
+    Me.btn_Informacao.ImageTransparentColor = System.Drawing.Color.Magenta
+    Me.btn_Informacao.Name = "btn_Informacao"
+    Me.btn_Informacao.Size = New System.Drawing.Size(23, 22)
+    Me.btn_Informacao.Text = "ToolStripButton4"
+    '
+    'separador4
+    '
+    Me.separador4.Name = "separador4"
+    Me.separador4.Size = New System.Drawing.Size(6, 25)
+    '
+    'btn_Sair
+    '
+    Me.btn_Sair.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+    Me.btn_Sair.Image = CType(resources.GetObject("btn_Sair.Image"), System.Drawing.Image)
+    Me.btn_Sair.ImageTransparentColor = System.Drawing.Color.Magenta
+    Me.btn_Sair.Name = "btn_Sair"
+    Me.btn_Sair.Size = New System.Drawing.Size(23, 22)
+    '
+    'Loading
+    '
+    Me.Loading.Alignment = System.Windows.Forms.ToolStripItemAlignment.Right
+    '
+    'Loading.LoadingCircleControl
+    '
+    Me.Loading.LoadingCircleControl.AccessibleName = "Loading"
+    Me.Loading.LoadingCircleControl.Active = False
+    Me.Loading.LoadingCircleControl.Color = System.Drawing.SystemColors.GradientInactiveCaption
+    Me.Loading.LoadingCircleControl.InnerCircleRadius = 8
+    Me.Loading.LoadingCircleControl.Location = New System.Drawing.Point(0, 0)
+    Me.Loading.LoadingCircleControl.Name = "Loading"
+    Me.Loading.LoadingCircleControl.NumberSpoke = 24
+    Me.Loading.LoadingCircleControl.OuterCircleRadius = 9
+    Me.Loading.LoadingCircleControl.RotationSpeed = 100
+    Me.Loading.LoadingCircleControl.Size = New System.Drawing.Size(26, 22)
+    Me.Loading.LoadingCircleControl.SpokeThickness = 4
+    Me.Loading.LoadingCircleControl.StylePreset = MRG.Controls.UI.LoadingCircle.StylePresets.IE7
+    Me.Loading.LoadingCircleControl.TabIndex = 1
+    Me.Loading.LoadingCircleControl.Text = "Aguarde Carregando..."
+    Me.Loading.LoadingCircleControl.Visible = False
+    Me.Loading.Name = "Loading"
+    Me.Loading.Size = New System.Drawing.Size(26, 22)
+    Me.Loading.Text = "Aguarde Carregando..."
+    Me.Loading.Visible = False
+    '
+    'btn_Historico_Alteracoes
+    '
+    Me.btn_Historico_Alteracoes.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+    Me.btn_Historico_Alteracoes.Image = CType(resources.GetObject("btn_Historico_Alteracoes.Image"), System.Drawing.Image)
+    Me.btn_Historico_Alteracoes.ImageTransparentColor = System.Drawing.Color.Magenta
+    Me.btn_Historico_Alteracoes.Name = "btn_Historico_Alteracoes"
+    Me.btn_Historico_Alteracoes.Size = New System.Drawing.Size(23, 22)
+    Me.btn_Historico_Alteracoes.ToolTipText = "Log / Histórico de Alterações"
+    '
+    'GroupBox1
+    '
+    Me.GroupBox1.Controls.Add(Me.lbl_ID)
+    Me.GroupBox1.Controls.Add(Me.ed_NrCNPJ)
+    Me.GroupBox1.Controls.Add(Me.Label6)
+    Me.GroupBox1.Controls.Add(Me.lbl_Fornecedor)
+    Me.GroupBox1.Controls.Add(Me.Label7)
+    Me.GroupBox1.Controls.Add(Me.ed_Entidade)
+    Me.GroupBox1.Controls.Add(Me.Label1)
+    Me.GroupBox1.Dock = System.Windows.Forms.DockStyle.Top
+    Me.GroupBox1.Location = New System.Drawing.Point(0, 25)
+    Me.GroupBox1.Name = "GroupBox1"
+    Me.GroupBox1.Size = New System.Drawing.Size(781, 108)
+    Me.GroupBox1.TabIndex = 1
+    Me.GroupBox1.TabStop = False
+    Me.GroupBox1.Text = "Dados da Entidade"
+    '
+    'lbl_ID
+    '
+    Me.lbl_ID.AutoSize = True
+    Me.lbl_ID.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+    Me.lbl_ID.Location = New System.Drawing.Point(128, 19)
+    Me.lbl_ID.Name = "lbl_ID"
+    Me.lbl_ID.Size = New System.Drawing.Size(42, 13)
+    Me.lbl_ID.TabIndex = 68
+    Me.lbl_ID.Text = "00000"
+    '
+    'ed_NrCNPJ
+    '
+    Me.ed_NrCNPJ.BackColor = System.Drawing.SystemColors.Window
+    Me.ed_NrCNPJ.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
+    Me.ed_NrCNPJ.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+    Me.ed_NrCNPJ.Location = New System.Drawing.Point(128, 64)
+    Me.ed_NrCNPJ.Name = "ed_NrCNPJ"
+    Me.ed_NrCNPJ.Size = New System.Drawing.Size(250, 21)
+    Me.ed_NrCNPJ.TabIndex = 1
+    Me.ed_NrCNPJ.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+    '
+    'Label6
+    '
+    Me.Label6.AutoSize = True
+    Me.Label6.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+    Me.Label6.Location = New System.Drawing.Point(53, 68)
+    Me.Label6.Name = "Label6"
+    Me.Label6.Size = New System.Drawing.Size(60, 13)
+    Me.Label6.TabIndex = 58
+    Me.Label6.Text = "CNPJ/CPF"
+    '
+    'lbl_Fornecedor
+    '
+    Me.lbl_Fornecedor.AutoSize = True
+    Me.lbl_Fornecedor.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+    Me.lbl_Fornecedor.Location = New System.Drawing.Point(220, 43)
+    Me.lbl_Fornecedor.Name = "lbl_Fornecedor"
+    Me.lbl_Fornecedor.Size = New System.Drawing.Size(62, 13)
+    Me.lbl_Fornecedor.TabIndex = 55
+    Me.lbl_Fornecedor.Text = "ENTIDADE"
+    '
+    'Label7
+    '
+    Me.Label7.AutoSize = True
+    Me.Label7.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+    Me.Label7.Location = New System.Drawing.Point(57, 43)
+    Me.Label7.Name = "Label7"
+    Me.Label7.Size = New System.Drawing.Size(56, 13)
+    Me.Label7.TabIndex = 54
+    Me.Label7.Text = "Entidade"
+    '
+    'ed_Entidade
+    '
+    Me.ed_Entidade.BackColor = System.Drawing.SystemColors.Window
+    Me.ed_Entidade.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+    Me.ed_Entidade.Location = New System.Drawing.Point(128, 39)
+    Me.ed_Entidade.Name = "ed_Entidade"
+    Me.ed_Entidade.Size = New System.Drawing.Size(60, 21)
+    Me.ed_Entidade.TabIndex = 0
+    Me.ed_Entidade.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+    '
+    'Label1
+    '
+    Me.Label1.AutoSize = True
+    Me.Label1.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+    Me.Label1.Location = New System.Drawing.Point(68, 19)
+    Me.Label1.Name = "Label1"
+    Me.Label1.Size = New System.Drawing.Size(45, 13)
+    Me.Label1.TabIndex = 48
+    Me.Label1.Text = "Código"
+    '
+    'GroupBox2
+    '
+    Me.GroupBox2.Controls.Add(Me.Label56)
+    Me.GroupBox2.Controls.Add(Me.cmb_Sexo)
+    Me.GroupBox2.Controls.Add(Me.Label2)
+    Me.GroupBox2.Controls.Add(Me.txt_Parentesco)
+    Me.GroupBox2.Controls.Add(Me.stb_Usuarios)
+    Me.GroupBox2.Controls.Add(Me.Label5)
+    Me.GroupBox2.Controls.Add(Me.txt_Nome)
+    Me.GroupBox2.Controls.Add(Me.Label10)
+    Me.GroupBox2.Controls.Add(Me.txt_DtNascimento)
+    Me.GroupBox2.Controls.Add(Me.Label4)
+    Me.GroupBox2.Controls.Add(Me.txt_NrCPF)
+    Me.GroupBox2.Controls.Add(Me.ed_Item)
+    Me.GroupBox2.Controls.Add(Me.Label3)
+    Me.GroupBox2.Dock = System.Windows.Forms.DockStyle.Top
+    Me.GroupBox2.Location = New System.Drawing.Point(0, 133)
+    Me.GroupBox2.Name = "GroupBox2"
+    Me.GroupBox2.Size = New System.Drawing.Size(781, 207)
+    Me.GroupBox2.TabIndex = 2
+    Me.GroupBox2.TabStop = False
+    Me.GroupBox2.Text = "Lançamento do Dependente "
+    '
+    'Label56
+    '
+    Me.Label56.AutoSize = True
+    Me.Label56.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+    Me.Label56.Location = New System.Drawing.Point(116, 145)
+    Me.Label56.Name = "Label56"
+    Me.Label56.Size = New System.Drawing.Size(31, 13)
+    Me.Label56.TabIndex = 178
+    Me.Label56.Text = "Sexo"
+    '
+    'cmb_Sexo
+    '
+    Me.cmb_Sexo.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+    Me.cmb_Sexo.FormattingEnabled = True
+    Me.cmb_Sexo.Items.AddRange(New Object() {"Masculino" & Global.Microsoft.VisualBasic.ChrW(9), "Feminino"})
+    Me.cmb_Sexo.Location = New System.Drawing.Point(162, 141)
+    Me.cmb_Sexo.Name = "cmb_Sexo"
+    Me.cmb_Sexo.Size = New System.Drawing.Size(85, 21)
+    Me.cmb_Sexo.TabIndex = 5
+    '
+    'Label2
+    '
+    Me.Label2.AutoSize = True
+    Me.Label2.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+    Me.Label2.Location = New System.Drawing.Point(45, 169)
+    Me.Label2.Name = "Label2"
+    Me.Label2.Size = New System.Drawing.Size(102, 13)
+    Me.Label2.TabIndex = 176
+    Me.Label2.Text = "Grau de Parentesco"
+    '
+    'txt_Parentesco
+    '
+    Me.txt_Parentesco.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+    Me.txt_Parentesco.Location = New System.Drawing.Point(162, 165)
+    Me.txt_Parentesco.Name = "txt_Parentesco"
+    Me.txt_Parentesco.Size = New System.Drawing.Size(202, 21)
+    Me.txt_Parentesco.TabIndex = 6
+    '
+    'stb_Usuarios
+    '
+    Me.stb_Usuarios.Dock = System.Windows.Forms.DockStyle.Top
+    Me.stb_Usuarios.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ed_DtCadastro, Me.lbl_DtCadastro, Me.ed_Usuario_Cadastro, Me.lbl_Usuario, Me.ed_DtAtualizacao, Me.lbl_DtAtualizacao, Me.ed_Usuario_Atualizou, Me.lbl_UsuarioAt})
+    Me.stb_Usuarios.Location = New System.Drawing.Point(3, 17)
+    Me.stb_Usuarios.Name = "stb_Usuarios"
+    Me.stb_Usuarios.Size = New System.Drawing.Size(775, 22)
+    Me.stb_Usuarios.TabIndex = 0
+    Me.stb_Usuarios.Text = "StatusStrip1"
+    '
+    'ed_DtCadastro
+    '
+    Me.ed_DtCadastro.Name = "ed_DtCadastro"
+    Me.ed_DtCadastro.Size = New System.Drawing.Size(93, 17)
+    Me.ed_DtCadastro.Text = "Cadastrado em: "
+    '
+    'lbl_DtCadastro
+    '
+    Me.lbl_DtCadastro.BorderSides = System.Windows.Forms.ToolStripStatusLabelBorderSides.Right
+    Me.lbl_DtCadastro.BorderStyle = System.Windows.Forms.Border3DStyle.Adjust
+    Me.lbl_DtCadastro.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+    Me.lbl_DtCadastro.Name = "lbl_DtCadastro"
+    Me.lbl_DtCadastro.Size = New System.Drawing.Size(130, 17)
+    Me.lbl_DtCadastro.Text = "99/99/9999 00:00:00"
+    Me.lbl_DtCadastro.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+    '
+    'ed_Usuario_Cadastro
+    '
+    Me.ed_Usuario_Cadastro.Name = "ed_Usuario_Cadastro"
+    Me.ed_Usuario_Cadastro.Size = New System.Drawing.Size(31, 17)
+    Me.ed_Usuario_Cadastro.Text = " por "
+    '
+    'lbl_Usuario
+    '
+    Me.lbl_Usuario.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+    Me.lbl_Usuario.Name = "lbl_Usuario"
+    Me.lbl_Usuario.Size = New System.Drawing.Size(111, 17)
+    Me.lbl_Usuario.Text = "Usuário Cadastrou"
+    '
+    'ed_DtAtualizacao
+    '
+    Me.ed_DtAtualizacao.Name = "ed_DtAtualizacao"
+    Me.ed_DtAtualizacao.Size = New System.Drawing.Size(92, 17)
+    Me.ed_DtAtualizacao.Text = " Atualizado em: "
+    '
+    'lbl_DtAtualizacao
+    '
+    Me.lbl_DtAtualizacao.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+    Me.lbl_DtAtualizacao.Name = "lbl_DtAtualizacao"
+    Me.lbl_DtAtualizacao.Size = New System.Drawing.Size(140, 17)
+    Me.lbl_DtAtualizacao.Text = "99/99/9999 00:00:0000"
+    '
+    'ed_Usuario_Atualizou
+    '
+    Me.ed_Usuario_Atualizou.Name = "ed_Usuario_Atualizou"
+    Me.ed_Usuario_Atualizou.Size = New System.Drawing.Size(31, 17)
+    Me.ed_Usuario_Atualizou.Text = " por "
+    '
+    'lbl_UsuarioAt
+    '
+    Me.lbl_UsuarioAt.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+    Me.lbl_UsuarioAt.Name = "lbl_UsuarioAt"
+    Me.lbl_UsuarioAt.Size = New System.Drawing.Size(106, 17)
+    Me.lbl_UsuarioAt.Text = "Usuário Atualizou"
+    '
+    'Label5
+    '
+    Me.Label5.AutoSize = True
+    Me.Label5.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+    Me.Label5.Location = New System.Drawing.Point(108, 73)
+    Me.Label5.Name = "Label5"
+    Me.Label5.Size = New System.Drawing.Size(39, 13)
+    Me.Label5.TabIndex = 82
+    Me.Label5.Text = "Nome"
+    '
+    'txt_Nome
+    '
+    Me.txt_Nome.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+    Me.txt_Nome.Location = New System.Drawing.Point(162, 69)
+    Me.txt_Nome.Name = "txt_Nome"
+    Me.txt_Nome.Size = New System.Drawing.Size(545, 21)
+    Me.txt_Nome.TabIndex = 2
+    '
+    'Label10
+    '
+    Me.Label10.AutoSize = True
+    Me.Label10.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+    Me.Label10.Location = New System.Drawing.Point(44, 121)
+    Me.Label10.Name = "Label10"
+    Me.Label10.Size = New System.Drawing.Size(103, 13)
+    Me.Label10.TabIndex = 58
+    Me.Label10.Text = "Data Nascimento"
+    '
+    'txt_DtNascimento
+    '
+    Me.txt_DtNascimento.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+    Me.txt_DtNascimento.Location = New System.Drawing.Point(162, 117)
+    Me.txt_DtNascimento.Name = "txt_DtNascimento"
+    Me.txt_DtNascimento.Size = New System.Drawing.Size(86, 21)
+    Me.txt_DtNascimento.TabIndex = 4
+    Me.txt_DtNascimento.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+    '
+    'Label4
+    '
+    Me.Label4.AutoSize = True
+    Me.Label4.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+    Me.Label4.Location = New System.Drawing.Point(120, 97)
+    Me.Label4.Name = "Label4"
+    Me.Label4.Size = New System.Drawing.Size(27, 13)
+    Me.Label4.TabIndex = 56
+    Me.Label4.Text = "CPF"
+    '
+    'txt_NrCPF
+    '
+    Me.txt_NrCPF.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+    Me.txt_NrCPF.Location = New System.Drawing.Point(162, 93)
+    Me.txt_NrCPF.Name = "txt_NrCPF"
+    Me.txt_NrCPF.Size = New System.Drawing.Size(202, 21)
+    Me.txt_NrCPF.TabIndex = 3
+    '
+    'ed_Item
+    '
+    Me.ed_Item.BackColor = System.Drawing.SystemColors.Window
+    Me.ed_Item.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+    Me.ed_Item.Location = New System.Drawing.Point(162, 45)
+    Me.ed_Item.Name = "ed_Item"
+    Me.ed_Item.Size = New System.Drawing.Size(60, 21)
+    Me.ed_Item.TabIndex = 1
+    Me.ed_Item.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+    '
+    'Label3
+    '
+    Me.Label3.AutoSize = True
+    Me.Label3.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+    Me.Label3.Location = New System.Drawing.Point(112, 48)
+    Me.Label3.Name = "Label3"
+    Me.Label3.Size = New System.Drawing.Size(35, 13)
+    Me.Label3.TabIndex = 29
+    Me.Label3.Text = "Item"
+    '
+    'GroupBox3
+    '
+    Me.GroupBox3.Controls.Add(Me.StatusStrip1)
+    Me.GroupBox3.Controls.Add(Me.Label18)
+    Me.GroupBox3.Controls.Add(Me.ed_TotalQuantidade)
+    Me.GroupBox3.Dock = System.Windows.Forms.DockStyle.Bottom
+    Me.GroupBox3.Location = New System.Drawing.Point(0, 482)
+    Me.GroupBox3.Name = "GroupBox3"
+    Me.GroupBox3.Size = New System.Drawing.Size(781, 90)
+    Me.GroupBox3.TabIndex = 4
+    Me.GroupBox3.TabStop = False
+    Me.GroupBox3.Text = "Quantidade de Dependentes"
+    '
+    'StatusStrip1
+    '
+    Me.StatusStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.st_Status})
+    Me.StatusStrip1.Location = New System.Drawing.Point(3, 65)
+    Me.StatusStrip1.Name = "StatusStrip1"
+    Me.StatusStrip1.Size = New System.Drawing.Size(775, 22)
+    Me.StatusStrip1.TabIndex = 83
+    Me.StatusStrip1.Text = "StatusStrip1"
+    '
+    'st_Status
+    '
+    Me.st_Status.AutoSize = False
+    Me.st_Status.Name = "st_Status"
+    Me.st_Status.Size = New System.Drawing.Size(500, 17)
+    Me.st_Status.Text = "Status"
+    Me.st_Status.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+    '
+    'Label18
+    '
+    Me.Label18.AutoSize = True
+    Me.Label18.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+    Me.Label18.Location = New System.Drawing.Point(30, 18)
+    Me.Label18.Name = "Label18"
+    Me.Label18.Size = New System.Drawing.Size(63, 13)
+    Me.Label18.TabIndex = 70
+    Me.Label18.Text = "Quantidade"
+    '
+    'ed_TotalQuantidade
+    '
+    Me.ed_TotalQuantidade.BackColor = System.Drawing.SystemColors.Window
+    Me.ed_TotalQuantidade.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+    Me.ed_TotalQuantidade.Location = New System.Drawing.Point(7, 34)
+    Me.ed_TotalQuantidade.Name = "ed_TotalQuantidade"
+    Me.ed_TotalQuantidade.Size = New System.Drawing.Size(86, 21)
+    Me.ed_TotalQuantidade.TabIndex = 0
+    Me.ed_TotalQuantidade.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+    '
+    'dgv_Detalhamento
+    '
+    Me.dgv_Detalhamento.AllowUserToAddRows = False
+    Me.dgv_Detalhamento.AllowUserToDeleteRows = False
+    Me.dgv_Detalhamento.AllowUserToOrderColumns = True
+    Me.dgv_Detalhamento.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.ColumnHeader
+    Me.dgv_Detalhamento.BackgroundColor = System.Drawing.Color.White
+    Me.dgv_Detalhamento.ColumnHeadersBorderStyle = System.Windows.Forms.DataGridViewHeaderBorderStyle.[Single]
+    Me.dgv_Detalhamento.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.CD_ITEM, Me.DS_NOME, Me.NR_CPF, Me.DT_NASCIMENTO, Me.DS_PARENTESCO})
+    Me.dgv_Detalhamento.Dock = System.Windows.Forms.DockStyle.Fill
+    Me.dgv_Detalhamento.EditMode = System.Windows.Forms.DataGridViewEditMode.EditProgrammatically
+    Me.dgv_Detalhamento.Location = New System.Drawing.Point(0, 340)
+    Me.dgv_Detalhamento.MultiSelect = False
+    Me.dgv_Detalhamento.Name = "dgv_Detalhamento"
+    Me.dgv_Detalhamento.RowHeadersBorderStyle = System.Windows.Forms.DataGridViewHeaderBorderStyle.[Single]
+    Me.dgv_Detalhamento.RowHeadersWidthSizeMode = System.Windows.Forms.DataGridViewRowHeadersWidthSizeMode.DisableResizing
+    DataGridViewCellStyle1.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+    Me.dgv_Detalhamento.RowsDefaultCellStyle = DataGridViewCellStyle1
+    Me.dgv_Detalhamento.RowTemplate.Height = 16
+    Me.dgv_Detalhamento.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
+    Me.dgv_Detalhamento.Size = New System.Drawing.Size(781, 142)
+    Me.dgv_Detalhamento.TabIndex = 3
+    '
+    'CD_ITEM
+    '
+    Me.CD_ITEM.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.None
+    Me.CD_ITEM.DataPropertyName = "CD_ITEM"
+    DataGridViewCellStyle2.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter
+    Me.CD_ITEM.DefaultCellStyle = DataGridViewCellStyle2
+    Me.CD_ITEM.FillWeight = 47.70442!
+    Me.CD_ITEM.HeaderText = "Item"
+    Me.CD_ITEM.Name = "CD_ITEM"
+    Me.CD_ITEM.Width = 40
+    '
+    'DS_NOME
+    '
+    Me.DS_NOME.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
+    Me.DS_NOME.DataPropertyName = "DS_NOME"
+    Me.DS_NOME.HeaderText = "Nome"
+    Me.DS_NOME.Name = "DS_NOME"
+    '
+    'NR_CPF
+    '
+    Me.NR_CPF.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.None
+    Me.NR_CPF.DataPropertyName = "NR_CPF"
+    Me.NR_CPF.HeaderText = "Nr. do Documento"
+    Me.NR_CPF.Name = "NR_CPF"
+    Me.NR_CPF.Width = 150
+    '
+    'DT_NASCIMENTO
+    '
+    Me.DT_NASCIMENTO.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.None
+    Me.DT_NASCIMENTO.DataPropertyName = "DT_NASCIMENTO"
+    Me.DT_NASCIMENTO.HeaderText = "Data de Nascimento"
+    Me.DT_NASCIMENTO.Name = "DT_NASCIMENTO"
+    Me.DT_NASCIMENTO.Width = 150
+    '
+    'DS_PARENTESCO
+    '
+    Me.DS_PARENTESCO.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.None
+    Me.DS_PARENTESCO.DataPropertyName = "DS_PARENTESCO"
+    Me.DS_PARENTESCO.HeaderText = "Parentesco"
+    Me.DS_PARENTESCO.MaxInputLength = 50
+    Me.DS_PARENTESCO.Name = "DS_PARENTESCO"
+    Me.DS_PARENTESCO.ReadOnly = True
+    Me.DS_PARENTESCO.Width = 150
+    '
+    'frm_Entidades_Dependentes
+    '
+    Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+    Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+    Me.ClientSize = New System.Drawing.Size(781, 572)
+    Me.Controls.Add(Me.dgv_Detalhamento)
+    Me.Controls.Add(Me.GroupBox3)
+    Me.Controls.Add(Me.GroupBox2)
+    Me.Controls.Add(Me.GroupBox1)
+    Me.Controls.Add(Me.bar_Menu)
+    Me.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+    Me.KeyPreview = True
+    Me.Name = "frm_Entidades_Dependentes"
+    Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+    Me.Tag = "4"
+    Me.Text = "Cadastro de Dependentes"
+    Me.bar_Menu.ResumeLayout(False)
+    Me.bar_Menu.PerformLayout()
+    Me.GroupBox1.ResumeLayout(False)
+    Me.GroupBox1.PerformLayout()
+    Me.GroupBox2.ResumeLayout(False)
+    Me.GroupBox2.PerformLayout()
+    Me.stb_Usuarios.ResumeLayout(False)
+    Me.stb_Usuarios.PerformLayout()
+    Me.GroupBox3.ResumeLayout(False)
+    Me.GroupBox3.PerformLayout()
+    Me.StatusStrip1.ResumeLayout(False)
+    Me.StatusStrip1.PerformLayout()
+    CType(Me.dgv_Detalhamento, System.ComponentModel.ISupportInitialize).EndInit()
+    Me.ResumeLayout(False)
+    Me.PerformLayout()
+
+End Sub
+    Friend WithEvents bar_Menu As ToolStrip
+    Friend WithEvents btn_Novo As ToolStripButton
+    Friend WithEvents btn_Editar As ToolStripButton
+    Friend WithEvents btn_Excluir As ToolStripButton
+    Friend WithEvents separador1 As ToolStripSeparator
+    Friend WithEvents btn_Pesquisar As ToolStripButton
+    Friend WithEvents btn_Imprimir As ToolStripButton
+    Friend WithEvents separador2 As ToolStripSeparator
+    Friend WithEvents btn_Salvar As ToolStripButton
+    Friend WithEvents btn_Cancelar As ToolStripButton
+    Friend WithEvents separador3 As ToolStripSeparator
+    Friend WithEvents btn_Ajuda As ToolStripButton
+    Friend WithEvents btn_Informacao As ToolStripButton
+    Friend WithEvents separador4 As ToolStripSeparator
+    Friend WithEvents btn_Sair As ToolStripButton
+    Friend WithEvents GroupBox1 As GroupBox
+    Friend WithEvents Label6 As Label
+    Friend WithEvents lbl_Fornecedor As Label
+    Friend WithEvents Label7 As Label
+    Friend WithEvents ed_Entidade As TextBox
+    Friend WithEvents Label1 As Label
+    Friend WithEvents ed_NrCNPJ As TextBox
+    Friend WithEvents GroupBox2 As GroupBox
+    Friend WithEvents ed_Item As TextBox
+    Friend WithEvents Label3 As Label
+    Friend WithEvents Label4 As Label
+    Friend WithEvents txt_NrCPF As TextBox
+    Friend WithEvents Label10 As Label
+    Friend WithEvents txt_DtNascimento As TextBox
+    Friend WithEvents GroupBox3 As GroupBox
+    Friend WithEvents Label18 As Label
+    Friend WithEvents ed_TotalQuantidade As TextBox
+    Friend WithEvents lbl_ID As Label
+    Friend WithEvents StatusStrip1 As StatusStrip
+    Friend WithEvents st_Status As ToolStripStatusLabel
+    Friend WithEvents Loading As MRG.Controls.UI.LoadingCircleToolStripMenuItem
+    Friend WithEvents dgv_Detalhamento As DataGridView
+    Friend WithEvents Label5 As Label
+    Friend WithEvents txt_Nome As TextBox
+    Friend WithEvents stb_Usuarios As StatusStrip
+    Friend WithEvents ed_DtCadastro As ToolStripStatusLabel
+    Friend WithEvents lbl_DtCadastro As ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Cadastro As ToolStripStatusLabel
+    Friend WithEvents lbl_Usuario As ToolStripStatusLabel
+    Friend WithEvents ed_DtAtualizacao As ToolStripStatusLabel
+    Friend WithEvents lbl_DtAtualizacao As ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Atualizou As ToolStripStatusLabel
+    Friend WithEvents lbl_UsuarioAt As ToolStripStatusLabel
+    Friend WithEvents btn_Historico_Alteracoes As ToolStripButton
+    Friend WithEvents Label2 As Label
+    Friend WithEvents txt_Parentesco As TextBox
+    Friend WithEvents Label56 As Label
+    Friend WithEvents cmb_Sexo As ComboBox
+    Friend WithEvents CD_ITEM As DataGridViewTextBoxColumn
+    Friend WithEvents DS_NOME As DataGridViewTextBoxColumn
+    Friend WithEvents NR_CPF As DataGridViewTextBoxColumn
+    Friend WithEvents DT_NASCIMENTO As DataGridViewTextBoxColumn
+    Friend WithEvents DS_PARENTESCO As DataGridViewTextBoxColumn
+End Class

@@ -1,0 +1,49 @@
+Partial Class frm_Entidades_Manutencao
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents bar_Menu As System.Windows.Forms.ToolStrip
+    Friend WithEvents btn_Pesquisar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Ajuda As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Informacao As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Sair As System.Windows.Forms.ToolStripButton
+    Friend WithEvents txt_CodEntidade_Inicial As System.Windows.Forms.TextBox
+    Friend WithEvents txt_CodEntidade_Final As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents btn_Executar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents pnl_Principal As System.Windows.Forms.Panel
+    Friend WithEvents dgv_Pesquisa As System.Windows.Forms.DataGridView
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Nenhum As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Todos As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Limpar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmb_Campos As System.Windows.Forms.ComboBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents txt_Para As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents txt_Tipo As System.Windows.Forms.TextBox
+    Friend WithEvents Label58 As System.Windows.Forms.Label
+    Friend WithEvents btn_Tipo As System.Windows.Forms.Button
+    Friend WithEvents lbl_Tipo As System.Windows.Forms.Label
+    Friend WithEvents lbl_Entidade As System.Windows.Forms.Label
+    Friend WithEvents btn_Entidade As System.Windows.Forms.Button
+    Friend WithEvents lab_Produto As System.Windows.Forms.Label
+    Friend WithEvents txt_Entidade As System.Windows.Forms.TextBox
+    Friend WithEvents txt_Classificacao As System.Windows.Forms.TextBox
+    Friend WithEvents Label59 As System.Windows.Forms.Label
+    Friend WithEvents btn_Classificacao As System.Windows.Forms.Button
+    Friend WithEvents lbl_Classificacao As System.Windows.Forms.Label
+    Friend WithEvents txt_Regiao As System.Windows.Forms.TextBox
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents btn_Regiao As System.Windows.Forms.Button
+    Friend WithEvents lbl_Regiao As System.Windows.Forms.Label
+    Friend WithEvents txt_Origem As System.Windows.Forms.TextBox
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents btn_Origem As System.Windows.Forms.Button
+    Friend WithEvents lbl_Origem As System.Windows.Forms.Label
+    Friend WithEvents lbl_Vendedor_Indicador_Venda As System.Windows.Forms.Label
+    Friend WithEvents btn_Vendedor_Indicador_Venda As System.Windows.Forms.Button
+    Friend WithEvents Label139 As System.Windows.Forms.Label
+End Class

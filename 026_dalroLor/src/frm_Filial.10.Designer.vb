@@ -1,0 +1,53 @@
+Partial Class frm_Filial
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Panel29 As System.Windows.Forms.Panel
+    Friend WithEvents Panel27 As System.Windows.Forms.Panel
+    Friend WithEvents Panel26 As System.Windows.Forms.Panel
+    Friend WithEvents Panel25 As System.Windows.Forms.Panel
+    Friend WithEvents Panel24 As System.Windows.Forms.Panel
+    Friend WithEvents Panel15 As System.Windows.Forms.Panel
+    Friend WithEvents Panel14 As System.Windows.Forms.Panel
+    Friend WithEvents Label62 As System.Windows.Forms.Label
+    Friend WithEvents Label63 As System.Windows.Forms.Label
+    Friend WithEvents Label64 As System.Windows.Forms.Label
+    Friend WithEvents pnl_Habilitar_Personalizar_Menu As System.Windows.Forms.Panel
+    Friend WithEvents cmb_Habilitar_Personalizar_Menu As System.Windows.Forms.ComboBox
+    Friend WithEvents Label65 As System.Windows.Forms.Label
+    Friend WithEvents lkb_Entidade As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkb_Empresa As System.Windows.Forms.LinkLabel
+    Friend WithEvents Panel59 As System.Windows.Forms.Panel
+    Friend WithEvents Panel58 As System.Windows.Forms.Panel
+    Friend WithEvents txt_Conta_Contabil_OutrosAcrescimos_CR As System.Windows.Forms.TextBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents btn_Conta_Contabil_OutrosAcrescimos_CR As System.Windows.Forms.Button
+    Friend WithEvents lbl_Conta_CTB_OutrosAcrescimos_CR As System.Windows.Forms.Label
+    Friend WithEvents txt_Conta_Contabil_OutrasDeducoes_CR As System.Windows.Forms.TextBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents btn_Conta_Contabil_OutrasDeducoes_CR As System.Windows.Forms.Button
+    Friend WithEvents lbl_Conta_CTB_OutrasDeducoes_CR As System.Windows.Forms.Label
+    Friend WithEvents Panel60 As System.Windows.Forms.Panel
+    Friend WithEvents txt_Conta_Contabil_OutrasDeducoes_CP As System.Windows.Forms.TextBox
+    Friend WithEvents Label66 As System.Windows.Forms.Label
+    Friend WithEvents btn_Conta_Contabil_OutrasDeducoes_CP As System.Windows.Forms.Button
+    Friend WithEvents lbl_Conta_CTB_OutrasDeducoes_CP As System.Windows.Forms.Label
+    Friend WithEvents Panel61 As System.Windows.Forms.Panel
+    Friend WithEvents txt_Conta_Contabil_OutrosAcrescimos_CP As System.Windows.Forms.TextBox
+    Friend WithEvents Label68 As System.Windows.Forms.Label
+    Friend WithEvents btn_Conta_Contabil_OutrosAcrescimos_CP As System.Windows.Forms.Button
+    Friend WithEvents lbl_Conta_CTB_OutrosAcrescimos_CP As System.Windows.Forms.Label
+    Friend WithEvents cmbQDrive As System.Windows.Forms.ComboBox
+    Friend WithEvents Label67 As System.Windows.Forms.Label
+    Friend WithEvents Panel57 As System.Windows.Forms.Panel
+    Friend WithEvents img_Foto As System.Windows.Forms.PictureBox
+    Friend WithEvents Label48 As System.Windows.Forms.Label
+    Friend WithEvents btn_Localizar As System.Windows.Forms.Button
+    Friend WithEvents btn_Apagar As System.Windows.Forms.Button
+    Friend WithEvents lbl_CaminhoImagem As System.Windows.Forms.Label
+    Friend WithEvents Panel40 As System.Windows.Forms.Panel
+    Friend WithEvents cmbSincronizarEDoc As System.Windows.Forms.ComboBox
+    Friend WithEvents Label69 As System.Windows.Forms.Label
+    Friend WithEvents Label70 As System.Windows.Forms.Label
+    Friend WithEvents lblCentroCustoCMV As System.Windows.Forms.Label
+    Friend WithEvents btnCentroCustoCMV As System.Windows.Forms.Button
+End Class

@@ -1,0 +1,52 @@
+Partial Class frm_Filial
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txt_Conta_Corrente_Devolucao As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Historico_Devolucao As System.Windows.Forms.Label
+    Friend WithEvents btn_Historico_Devolucao As System.Windows.Forms.Button
+    Friend WithEvents Label47 As System.Windows.Forms.Label
+    Friend WithEvents txt_Historico_Devolucao As System.Windows.Forms.TextBox
+    Friend WithEvents pnl_Cabecalho As System.Windows.Forms.Panel
+    Friend WithEvents stb_Usuarios As System.Windows.Forms.StatusStrip
+    Friend WithEvents ed_DtCadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_DtCadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Cadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_Usuario As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_DtAtualizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_DtAtualizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Atualizou As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_UsuarioAt As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents pnl_Principal As System.Windows.Forms.Panel
+    Friend WithEvents lbl_Almoxarifado As System.Windows.Forms.Label
+    Friend WithEvents btn_Almoxarifado As System.Windows.Forms.Button
+    Friend WithEvents lab_Almoxarifado As System.Windows.Forms.Label
+    Friend WithEvents txt_Almoxarifado As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Conta_CTB_Recebimento_Servicos_AVista As System.Windows.Forms.Label
+    Friend WithEvents btn_Conta_CTB_Recebimento_Servicos_AVista As System.Windows.Forms.Button
+    Friend WithEvents Label54 As System.Windows.Forms.Label
+    Friend WithEvents txt_Conta_CTB_Recebimento_Servicos_AVista As System.Windows.Forms.TextBox
+    Friend WithEvents cmb_Nr_Casas_Decimais_Quantidades_Entrada As System.Windows.Forms.ComboBox
+    Friend WithEvents Label43 As System.Windows.Forms.Label
+    Friend WithEvents Label55 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Nr_Casas_Decimais_Valor_Unitario_Entrada As System.Windows.Forms.ComboBox
+    Friend WithEvents Label56 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Forma_Faturamento_Orcamento As System.Windows.Forms.ComboBox
+    Friend WithEvents Label57 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Validar_Licenca_PF_Entidade_Sem_Licenca As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_Historico_Adiantamento_Pagar As System.Windows.Forms.Label
+    Friend WithEvents btn_Historico_Adiantamento_Pagar As System.Windows.Forms.Button
+    Friend WithEvents Label59 As System.Windows.Forms.Label
+    Friend WithEvents txt_Historico_Adiantamento_Pagar As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label58 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Escritorio_Contabil As Label
+    Friend WithEvents btn_Escritorio_Contabil As Button
+    Friend WithEvents txt_Escritorio_Contabil As TextBox
+    Friend WithEvents lbl_Historico_Multa_Pag As System.Windows.Forms.Label
+    Friend WithEvents btn_Historico_Multa_Pag As System.Windows.Forms.Button
+    Friend WithEvents lab_Historico_Multa_Pag As System.Windows.Forms.Label
+    Friend WithEvents txt_Historico_Multa_Pag As System.Windows.Forms.TextBox
+    Friend WithEvents Panel3 As Panel
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents Panel2 As Panel
+End Class

@@ -1,0 +1,54 @@
+Partial Class frm_Financeiro_Acerto_Cooperados
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents nav_Bar As System.Windows.Forms.BindingNavigator
+    Friend WithEvents btn_Ajuda As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Pesquisar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Limpar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Baixar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Todos As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Nenhum As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Sair As System.Windows.Forms.ToolStripButton
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents txt_Ven_DataFinal_Receber As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents txt_Ven_DataInicial_Receber As System.Windows.Forms.TextBox
+    Friend WithEvents txt_Emi_DataFinal_Receber As System.Windows.Forms.TextBox
+    Friend WithEvents txt_Emi_DataInicial_Receber As System.Windows.Forms.TextBox
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents txt_Entidade As System.Windows.Forms.TextBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents btn_Entidade As System.Windows.Forms.Button
+    Friend WithEvents lbl_Entidade As System.Windows.Forms.Label
+    Friend WithEvents dgv_Contas_AReceber As DataHelper.DataGridViewSummary.DataGridViewSummary
+    Friend WithEvents X_BAIXAR As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents CD_LANCAMENTO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_DOCUMENTO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_DOCUMENTO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DT_EMISSAO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DT_VENCIMENTO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_PARCELA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_RECEBIDO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_SALDO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_PARCELA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_MOEDA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_CONTA_CORRENTE As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_JURO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_MULTA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_DESCONTO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_COTACAO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_OBS As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_OUTROS_ACRESCIMOS_CR As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_OUTRAS_DEDUCOES_CR As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents gb_Filtrar_Titulos As System.Windows.Forms.GroupBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents txt_DtFinal As System.Windows.Forms.TextBox
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents txt_DtInicial As System.Windows.Forms.TextBox
+End Class

@@ -1,0 +1,62 @@
+Partial Class frm_Financeiro_Baixa_Titulos_Baixa
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txt_Historico As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Conta_Corrente As System.Windows.Forms.Label
+    Friend WithEvents btn_Conta_Corrente As System.Windows.Forms.Button
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents txt_Conta_Corrente As System.Windows.Forms.TextBox
+    Friend WithEvents ed_Item As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents ed_NrParcela As System.Windows.Forms.TextBox
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Moeda As System.Windows.Forms.Label
+    Friend WithEvents btn_Moeda As System.Windows.Forms.Button
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents txt_Moeda As System.Windows.Forms.TextBox
+    Friend WithEvents lab_Origem As System.Windows.Forms.Label
+    Friend WithEvents ed_VlParcela As System.Windows.Forms.TextBox
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents ed_DtVencimento As System.Windows.Forms.TextBox
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Conta_CTB As System.Windows.Forms.Label
+    Friend WithEvents btn_Conta_CTB As System.Windows.Forms.Button
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents txt_Conta_CTB As System.Windows.Forms.TextBox
+    Friend WithEvents ed_CNPJCPF As System.Windows.Forms.TextBox
+    Friend WithEvents ed_VlSaldo As System.Windows.Forms.TextBox
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents btn_Custos As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Recibo As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ed_Filial As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Filial As System.Windows.Forms.Label
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
+    Friend WithEvents st_Status As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_Movimenta_Limite_Credito As System.Windows.Forms.Label
+    Friend WithEvents btn_Historico_Alteracoes As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ed_VlSaldo_Cotacao As System.Windows.Forms.TextBox
+    Friend WithEvents lab_VlSaldo_Cotacao As System.Windows.Forms.Label
+    Friend WithEvents ed_VlCotacao As System.Windows.Forms.TextBox
+    Friend WithEvents lab_VlCotacao As System.Windows.Forms.Label
+    Friend WithEvents txt_VlCotacao As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents ed_NrParcelas As System.Windows.Forms.TextBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents txt_OBS As System.Windows.Forms.TextBox
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents pnl_Principal As System.Windows.Forms.Panel
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents Panel14 As System.Windows.Forms.Panel
+    Friend WithEvents Panel15 As System.Windows.Forms.Panel
+    Friend WithEvents Panel16 As System.Windows.Forms.Panel
+    Friend WithEvents Panel17 As System.Windows.Forms.Panel
+    Friend WithEvents Panel12 As System.Windows.Forms.Panel
+    Friend WithEvents Panel11 As System.Windows.Forms.Panel
+    Friend WithEvents Panel10 As System.Windows.Forms.Panel
+    Friend WithEvents Panel9 As System.Windows.Forms.Panel
+    Friend WithEvents Panel8 As System.Windows.Forms.Panel
+    Friend WithEvents pnl_Cheque As System.Windows.Forms.Panel
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+
+End Class

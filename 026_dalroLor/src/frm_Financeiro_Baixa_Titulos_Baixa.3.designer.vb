@@ -1,0 +1,53 @@
+Partial Class frm_Financeiro_Baixa_Titulos_Baixa
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents lay_Produto As System.Windows.Forms.Panel
+    Friend WithEvents dgv_Detalhamento As System.Windows.Forms.DataGridView
+    Friend WithEvents ed_VlTotal_Desconto As System.Windows.Forms.TextBox
+    Friend WithEvents lab_VlTotal_Desconto As System.Windows.Forms.Label
+    Friend WithEvents stb_Usuarios As System.Windows.Forms.StatusStrip
+    Friend WithEvents ed_DtCadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_DtCadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Cadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_Usuario As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_DtAtualizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_DtAtualizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Atualizou As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_UsuarioAt As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ToolStripStatusLabel1 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_Usuarios_Autorizacoes As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lab_UsuarioAutorizou_Credito As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_UsuarioAutorizou_Credito As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_UsuarioAutorizou_Credito As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents pnl_VlMulta As System.Windows.Forms.Panel
+    Friend WithEvents txt_VlMulta As System.Windows.Forms.TextBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Panel13 As System.Windows.Forms.Panel
+    Friend WithEvents txt_FrPagto As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_FrPagto As System.Windows.Forms.Label
+    Friend WithEvents btn_FrPagto As System.Windows.Forms.Button
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents lay_PrDesconto As System.Windows.Forms.Panel
+    Friend WithEvents lbl_PrDesconto_Cascata As System.Windows.Forms.Label
+    Friend WithEvents txt_PrDesconto As System.Windows.Forms.TextBox
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents txt_VlOutros_Acrescimos As System.Windows.Forms.TextBox
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents txt_VlOutras_Deducoes As System.Windows.Forms.TextBox
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents txt_Conta_Contabil_OutrosAcrescimos As System.Windows.Forms.TextBox
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents btn_Conta_Contabil_OutrosAcrescimos As System.Windows.Forms.Button
+    Friend WithEvents lbl_Conta_CTB_OutrosAcrescimos As System.Windows.Forms.Label
+    Friend WithEvents txt_Conta_Contabil_OutrasDeducoes As System.Windows.Forms.TextBox
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents btn_Conta_Contabil_OutrasDeducoes As System.Windows.Forms.Button
+    Friend WithEvents lbl_Conta_CTB_OutrasDeducoes As System.Windows.Forms.Label
+    Friend WithEvents btn_Modelo_Baixa As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ed_Numero_NFSE As System.Windows.Forms.TextBox
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,56 @@
+Partial Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents BindingNavigatorCountItem As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents BindingNavigatorMoveFirstItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorMovePreviousItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BindingNavigatorPositionItem As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents BindingNavigatorSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BindingNavigatorMoveNextItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorMoveLastItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents nav_Bar As System.Windows.Forms.BindingNavigator
+    Friend WithEvents ToolStripLabel1 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents btn_Ajuda As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Baixar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButton1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripTextBox1 As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButton3 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton4 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Sair As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Menu_Grid As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnu_AnotacoesNaAgenda As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_NovaAnotacaoNaAgenda As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnl_Filtro As System.Windows.Forms.Panel
+    Friend WithEvents pnl_Valores As System.Windows.Forms.Panel
+    Friend WithEvents pnl_Titulos As System.Windows.Forms.Panel
+    Friend WithEvents tab_Principal As System.Windows.Forms.TabControl
+    Friend WithEvents tab_Titulos As System.Windows.Forms.TabPage
+    Friend WithEvents dgv_Titulos As DataHelper.DataGridViewSummary.DataGridViewSummary
+    Friend WithEvents mnu_Separador_Financeiro As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnu_Autorizar_Pagamento As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Baixa_Adto_Cliente As System.Windows.Forms.ComboBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents txt_NrCheque As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Moeda As System.Windows.Forms.Label
+    Friend WithEvents btn_Moeda As System.Windows.Forms.Button
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents txt_Moeda As System.Windows.Forms.TextBox
+    Friend WithEvents txt_DtRecebimento As System.Windows.Forms.TextBox
+    Friend WithEvents lab_DtColetiva As System.Windows.Forms.Label
+    Friend WithEvents lbl_Historico As System.Windows.Forms.Label
+    Friend WithEvents btn_Historico As System.Windows.Forms.Button
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents txt_Historico As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Conta_Corrente_Baixa As System.Windows.Forms.Label
+    Friend WithEvents btn_Conta_Corrente_Baixa As System.Windows.Forms.Button
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,51 @@
+Partial Class frm_Financeiro_Boletos_Arquivo_Remessa
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents pnl_Titulos As System.Windows.Forms.Panel
+    Friend WithEvents tab_Contas_AReceber As System.Windows.Forms.TabPage
+    Friend WithEvents tab_Titulos As System.Windows.Forms.TabControl
+    Friend WithEvents btn_Gerar_Arquivo As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Todos As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Nenhum As System.Windows.Forms.ToolStripButton
+    Friend WithEvents lbl_Convenio As System.Windows.Forms.Label
+    Friend WithEvents btn_Convenio As System.Windows.Forms.Button
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents txt_Convenio As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Carteira As System.Windows.Forms.Label
+    Friend WithEvents btn_Carteira As System.Windows.Forms.Button
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents txt_Carteira As System.Windows.Forms.TextBox
+    Friend WithEvents cmb_Bancos As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents gb_Titulos As System.Windows.Forms.GroupBox
+    Friend WithEvents lbl_NrDocumentos As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents lbl_VlGerar As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents lbl_VlPesquisado As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents dgv_Titulos As System.Windows.Forms.DataGridView
+    Friend WithEvents txt_DtInicial_Emissao As System.Windows.Forms.TextBox
+    Friend WithEvents txt_DtFinal_Emissao As System.Windows.Forms.TextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents chb_Exibir_Titulos_Gerados As System.Windows.Forms.CheckBox
+    Friend WithEvents btn_Imprimir As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Detalhamento As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents btn_AbrirCadastroDaEntidadeSelecionada As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Analise_Credito As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_HistoricoResumido_Cliente As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Historico_Cliente As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Contas_AReceber As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lab_NrArquivo_Remessa_Texto As System.Windows.Forms.Label
+    Friend WithEvents txt_NrArquivo_Remessa As System.Windows.Forms.TextBox
+    Friend WithEvents lab_NrArquivo_Remessa As System.Windows.Forms.Label
+    Friend WithEvents txt_DtRemessa_Inicial As System.Windows.Forms.TextBox
+    Friend WithEvents txt_DtRemessa_Final As System.Windows.Forms.TextBox
+    Friend WithEvents lab_DtRemessa_A As System.Windows.Forms.Label
+    Friend WithEvents labEL_DtRemessa_De As System.Windows.Forms.Label
+    Friend WithEvents X_BAIXAR As DataGridViewCheckBoxColumn
+    Friend WithEvents CD_LANCAMENTO As DataGridViewTextBoxColumn
+End Class

@@ -1,0 +1,59 @@
+Partial Class frm_Financeiro_Boletos_Arquivo_Retorno
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btn_Moeda As System.Windows.Forms.Button
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents txt_Moeda As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_NrNaoLocalizados As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents lbl_NrBaixados As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents lbl_NrLocalizados As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents lbl_VlSaldo_Receber As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents btn_Imprimir As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Menu As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnu_Estornar_Baixa_Titulo_Selecionado As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Selecionar_Titulos_Estornar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents lbl_Boleto_Agrupado As System.Windows.Forms.Label
+    Friend WithEvents txt_DtRecebimento As System.Windows.Forms.TextBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+
+    Friend WithEvents btn_SituacaoTitulos As ToolStripButton
+    Friend WithEvents grbAtualizarSituacaoTitulos As GroupBox
+    Friend WithEvents lblSituacao As Label
+    Friend WithEvents txtSituacao As TextBox
+    Friend WithEvents btnSituacao As Button
+    Friend WithEvents labelSituacao As Label
+    Friend WithEvents txtDataAtualizacaoSituacao As TextBox
+    Friend WithEvents labelDataAtualizacaoSituacao As Label
+    Friend WithEvents cmdAtualizarSituacaoTitulos As Button
+    Friend WithEvents CD_RETORNO As DataGridViewTextBoxColumn
+    Friend WithEvents X_BAIXAR As DataGridViewCheckBoxColumn
+    Friend WithEvents CD_LANCAMENTO As DataGridViewTextBoxColumn
+    Friend WithEvents DS_CLIENTE As DataGridViewTextBoxColumn
+    Friend WithEvents NR_PARCELA As DataGridViewTextBoxColumn
+    Friend WithEvents NR_DOCUMENTO As DataGridViewTextBoxColumn
+    Friend WithEvents NR_NOSSO_NUMERO As DataGridViewTextBoxColumn
+    Friend WithEvents DT_VENCIMENTO As DataGridViewTextBoxColumn
+    Friend WithEvents DT_CREDITO As DataGridViewTextBoxColumn
+    Friend WithEvents VL_TITULO As DataGridViewTextBoxColumn
+    Friend WithEvents VL_JURO As DataGridViewTextBoxColumn
+    Friend WithEvents VL_DESCONTO As DataGridViewTextBoxColumn
+    Friend WithEvents VL_PAGO As DataGridViewTextBoxColumn
+    Friend WithEvents VL_DESPESAS As DataGridViewTextBoxColumn
+    Friend WithEvents VL_SALDO As DataGridViewTextBoxColumn
+    Friend WithEvents X_LOCALIZADO As DataGridViewTextBoxColumn
+    Friend WithEvents X_BAIXADO As DataGridViewTextBoxColumn
+    Friend WithEvents DS_IDENTIFICACAO_OCORRENCIA As DataGridViewTextBoxColumn
+    Friend WithEvents DS_MOTIVO_OCORRENCIA_HUM As DataGridViewTextBoxColumn
+    Friend WithEvents DS_MOTIVO_OCORRENCIA_DOIS As DataGridViewTextBoxColumn
+    Friend WithEvents DS_MOTIVO_OCORRENCIA_TRES As DataGridViewTextBoxColumn
+    Friend WithEvents DS_MOTIVO_OCORRENCIA_QUATRO As DataGridViewTextBoxColumn
+    Friend WithEvents DS_MOTIVO_OCORRENCIA_CINCO As DataGridViewTextBoxColumn
+    Friend WithEvents CD_CLIENTE As DataGridViewTextBoxColumn
+    Friend WithEvents CD_NOTA_FATURAMENTO As DataGridViewTextBoxColumn
+    Friend WithEvents X_DESCONTADO As DataGridViewTextBoxColumn
+End Class

@@ -1,0 +1,52 @@
+Partial Class frm_Financeiro_Boletos_Impressao_Coletiva
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lbl_FrPagto As System.Windows.Forms.Label
+    Friend WithEvents btn_FrPagto As System.Windows.Forms.Button
+    Friend WithEvents txt_FrPagto As System.Windows.Forms.TextBox
+    Friend WithEvents txt_DtInicial As System.Windows.Forms.TextBox
+    Friend WithEvents txt_DtFinal As System.Windows.Forms.TextBox
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents X_ReImpressao As System.Windows.Forms.RadioButton
+    Friend WithEvents X_Novo As System.Windows.Forms.RadioButton
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents txt_NrCopias As System.Windows.Forms.TextBox
+    Friend WithEvents lab_NrNosso_Numero As System.Windows.Forms.Label
+    Friend WithEvents txt_NrNosso_Numero As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Convenio As System.Windows.Forms.Label
+    Friend WithEvents btn_Convenio As System.Windows.Forms.Button
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents txt_Convenio As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents txt_NrDocumento_Inicial As System.Windows.Forms.TextBox
+    Friend WithEvents txt_NrDocumento_Final As System.Windows.Forms.TextBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents btn_Detalhamento As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents btn_AbrirCadastroDaEntidadeSelecionada As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Analise_Credito As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_HistoricoResumido_Cliente As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Historico_Cliente As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnl_Filtro As System.Windows.Forms.Panel
+    Friend WithEvents pnl_Titulos As System.Windows.Forms.Panel
+    Friend WithEvents tab_Titulos As System.Windows.Forms.TabControl
+    Friend WithEvents tab_Pedidos As System.Windows.Forms.TabPage
+    Friend WithEvents dgv_Titulos As System.Windows.Forms.DataGridView
+    Friend WithEvents cmb_Exbir_Adiantamentos As System.Windows.Forms.ComboBox
+    Friend WithEvents lab_Exbir_Adiantamentos As System.Windows.Forms.Label
+    Friend WithEvents cmb_Exibir_Titulos_Remessa_Gerada As System.Windows.Forms.ComboBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents X_Nao_Exibir_Boletos_Gerados As System.Windows.Forms.CheckBox
+    Friend WithEvents btn_Email As System.Windows.Forms.ToolStripButton
+    Friend WithEvents X_GERAR As DataGridViewCheckBoxColumn
+    Friend WithEvents CD_LANCAMENTO As DataGridViewTextBoxColumn
+    Friend WithEvents CD_CEDENTE As DataGridViewTextBoxColumn
+    Friend WithEvents NR_DOCUMENTO As DataGridViewTextBoxColumn
+    Friend WithEvents NR_PARCELA As DataGridViewTextBoxColumn
+    Friend WithEvents CD_CARTEIRA As DataGridViewTextBoxColumn
+    Friend WithEvents CD_FORMA_PAGAMENTO As DataGridViewTextBoxColumn
+    Friend WithEvents DT_EMISSAO As DataGridViewTextBoxColumn
+    Friend WithEvents DT_VENCIMENTO As DataGridViewTextBoxColumn
+End Class

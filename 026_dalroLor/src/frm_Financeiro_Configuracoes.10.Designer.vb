@@ -1,0 +1,53 @@
+Partial Class frm_Financeiro_Configuracoes
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txt_Dias_Data_Base_Juros_Multa As System.Windows.Forms.TextBox
+    Friend WithEvents Label89 As System.Windows.Forms.Label
+    Friend WithEvents Label91 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Permite_Excluir_Cheques_Vinculados_Baixa As System.Windows.Forms.ComboBox
+    Friend WithEvents Label90 As System.Windows.Forms.Label
+    Friend WithEvents txt_FormasdePagamento_Autorizadas As System.Windows.Forms.TextBox
+    Friend WithEvents Label148 As System.Windows.Forms.Label
+    Friend WithEvents Label149 As System.Windows.Forms.Label
+    Friend WithEvents GroupBoxCooperados As System.Windows.Forms.GroupBox
+    Friend WithEvents Label92 As System.Windows.Forms.Label
+    Friend WithEvents Label93 As System.Windows.Forms.Label
+    Friend WithEvents Label94 As System.Windows.Forms.Label
+    Friend WithEvents txt_FormaPagamentoCooperado As System.Windows.Forms.TextBox
+    Friend WithEvents btn_FormaPagamentoCooperado As System.Windows.Forms.Button
+    Friend WithEvents Label95 As System.Windows.Forms.Label
+    Friend WithEvents lbl_CarteiraCooperado As System.Windows.Forms.Label
+    Friend WithEvents txt_CarteiraCooperado As System.Windows.Forms.TextBox
+    Friend WithEvents btn_CarteiraCooperado As System.Windows.Forms.Button
+    Friend WithEvents lbl_FormaPagamentoCooperado As System.Windows.Forms.Label
+    Friend WithEvents lbl_ModeloCPCooperado As System.Windows.Forms.Label
+    Friend WithEvents txt_ModeloCPCooperado As System.Windows.Forms.TextBox
+    Friend WithEvents btn_ModeloBaixaCP As System.Windows.Forms.Button
+    Friend WithEvents lbl_ModeloCRCooperado As System.Windows.Forms.Label
+    Friend WithEvents txt_ModeloCRCooperado As System.Windows.Forms.TextBox
+    Friend WithEvents btn_ModeloBaixaCR As System.Windows.Forms.Button
+    Friend WithEvents Label96 As System.Windows.Forms.Label
+    Friend WithEvents txt_Ultimo_Documento_CR As System.Windows.Forms.TextBox
+    Friend WithEvents cmb_Visualiza_Boleto_Apos_Emissao_NF As System.Windows.Forms.ComboBox
+    Friend WithEvents Label97 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Diferenca_Conciliacao As System.Windows.Forms.ComboBox
+    Friend WithEvents Label98 As System.Windows.Forms.Label
+    Friend WithEvents Label99 As System.Windows.Forms.Label
+    Friend WithEvents txtFormaPagamentoAVista As System.Windows.Forms.TextBox
+    Friend WithEvents lblFormaPagamentoAVista As System.Windows.Forms.Label
+    Friend WithEvents btnFormaPagamentoAVista As System.Windows.Forms.Button
+    Friend WithEvents cmbGerarParcelasAutomaticamente As System.Windows.Forms.ComboBox
+    Friend WithEvents Label100 As System.Windows.Forms.Label
+    Friend WithEvents Label101 As System.Windows.Forms.Label
+    Friend WithEvents cmbExibirVencimentoTelaPagamento As System.Windows.Forms.ComboBox
+    Friend WithEvents Label102 As System.Windows.Forms.Label
+    Friend WithEvents cmbConferenciaCaixaCega As System.Windows.Forms.ComboBox
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents cmbPermiteTrocoNfVenda As System.Windows.Forms.ComboBox
+    Friend WithEvents Label103 As System.Windows.Forms.Label
+    Friend WithEvents cmbDeduzDescontoDesdobramentoCustoNotaVenda As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbDeduzDescontoDesdobramentoCustoOutrasNotas As System.Windows.Forms.ComboBox
+    Friend WithEvents Label104 As System.Windows.Forms.Label
+    Friend WithEvents Label105 As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,50 @@
+Partial Class frm_Financeiro_Configuracoes
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents bar_Menu As System.Windows.Forms.ToolStrip
+    Friend WithEvents btn_Editar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Salvar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Cancelar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Ajuda As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Informacao As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Sair As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Loading As MRG.Controls.UI.LoadingCircleToolStripMenuItem
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
+    Friend WithEvents st_Status As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents separador1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Exibir_Produtos_Duplicata As System.Windows.Forms.ComboBox
+    Friend WithEvents btn_Historico_Alteracoes As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents txt_Carteira As System.Windows.Forms.TextBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents btn_Carteira As System.Windows.Forms.Button
+    Friend WithEvents lbl_FrPagto As System.Windows.Forms.Label
+    Friend WithEvents lbl_Carteira As System.Windows.Forms.Label
+    Friend WithEvents btn_FrPagto As System.Windows.Forms.Button
+    Friend WithEvents lbl_Convenio As System.Windows.Forms.Label
+    Friend WithEvents txt_FrPagto As System.Windows.Forms.TextBox
+    Friend WithEvents txt_Convenio As System.Windows.Forms.TextBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents btn_Convenio As System.Windows.Forms.Button
+    Friend WithEvents gb_Risco As System.Windows.Forms.GroupBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents txt_Risco_Alto As System.Windows.Forms.TextBox
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents txt_Risco_Medio As System.Windows.Forms.TextBox
+    Friend WithEvents txt_Risco_Baixo As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Moeda As System.Windows.Forms.Label
+    Friend WithEvents btn_Moeda As System.Windows.Forms.Button
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents txt_Moeda As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Historico As System.Windows.Forms.Label
+    Friend WithEvents btn_Historico As System.Windows.Forms.Button
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents txt_Historico As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Conta_Corrente_Baixa As System.Windows.Forms.Label
+    Friend WithEvents btn_Conta_Corrente_Baixa As System.Windows.Forms.Button
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+End Class

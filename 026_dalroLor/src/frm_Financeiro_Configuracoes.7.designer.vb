@@ -1,0 +1,54 @@
+Partial Class frm_Financeiro_Configuracoes
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Conta_CTB_Debito_Obrigatorio As System.Windows.Forms.ComboBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Conta_CTB_Credito_Obrigatorio As System.Windows.Forms.ComboBox
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Transferencia_Financeira_Devolucao_NF As System.Windows.Forms.ComboBox
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Metodo_Gerar_Adiantamento_Devolucao As System.Windows.Forms.ComboBox
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Controlar_Vendedor_Agrupamento_Fatura As System.Windows.Forms.ComboBox
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Alerta_CP_Pendente_Baixa_CR As System.Windows.Forms.ComboBox
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Alerta_CR_Pendente_Baixa_CP As System.Windows.Forms.ComboBox
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Pesquisa_Historico_Fornecedor_Automatico As System.Windows.Forms.ComboBox
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Pesquisa_Historico_Cliente_Automatico As System.Windows.Forms.ComboBox
+    Friend WithEvents cmb_Exibir_Adiantamento_Relatorios As System.Windows.Forms.ComboBox
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Obrigatorio_Informar_Historico_CR As System.Windows.Forms.ComboBox
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Obrigatorio_Informar_Historico_CP As System.Windows.Forms.ComboBox
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Exibir_Cheques_Relatorios As System.Windows.Forms.ComboBox
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents txt_Historico_CP_Automatico As System.Windows.Forms.TextBox
+    Friend WithEvents Label38 As System.Windows.Forms.Label
+    Friend WithEvents btn_Historico_CP_Automatico As System.Windows.Forms.Button
+    Friend WithEvents lbl_Historico_CP_Automatico As System.Windows.Forms.Label
+    Friend WithEvents txt_Historico_CR_Automatico As System.Windows.Forms.TextBox
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents btn_Historico_CR_Automatico As System.Windows.Forms.Button
+    Friend WithEvents lbl_Historico_CR_Automatico As System.Windows.Forms.Label
+    Friend WithEvents txt_Conta_CTB_Adiantamento As System.Windows.Forms.TextBox
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents btn_Conta_CTB_Adiantamento As System.Windows.Forms.Button
+    Friend WithEvents lbl_Conta_CTB_Adiantamento As System.Windows.Forms.Label
+    Friend WithEvents txt_Conta_CTB_Adiantamento_Fornecedor As System.Windows.Forms.TextBox
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents btn_Conta_CTB_Adiantamento_Fornecedor As System.Windows.Forms.Button
+    Friend WithEvents lbl_Conta_CTB_Adiantamento_Fornecedor As System.Windows.Forms.Label
+    Friend WithEvents cmb_Permitir_Agrupar_Titulos_Meses_Diferentes As System.Windows.Forms.ComboBox
+    Friend WithEvents Label40 As System.Windows.Forms.Label
+    Friend WithEvents txt_Conta_CTB_Exterior As System.Windows.Forms.TextBox
+    Friend WithEvents Label41 As System.Windows.Forms.Label
+    Friend WithEvents btn_Conta_CTB_Exterior_Diversos As System.Windows.Forms.Button
+    Friend WithEvents lbl_Conta_CTB_Exterior As System.Windows.Forms.Label
+    Friend WithEvents lab_Impressora_Danfe As System.Windows.Forms.Label
+    Friend WithEvents cmb_Impressora_Danfe As System.Windows.Forms.ComboBox
+End Class

@@ -1,0 +1,49 @@
+Partial Class frm_Financeiro_Configuracoes
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cmb_Exibir_Devolucoes_Relatorio_Razao_Duplicatas_CR As System.Windows.Forms.ComboBox
+    Friend WithEvents Label42 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Exibir_Pendencias_Financeiras_Grupo_Entidade As System.Windows.Forms.ComboBox
+    Friend WithEvents Label43 As System.Windows.Forms.Label
+    Friend WithEvents txt_Classificacao_Pesquisa_CTB_Baixa_CP As System.Windows.Forms.TextBox
+    Friend WithEvents Label44 As System.Windows.Forms.Label
+    Friend WithEvents Label45 As System.Windows.Forms.Label
+    Friend WithEvents txt_Classificacao_Pesquisa_CTB_Baixa_CR As System.Windows.Forms.TextBox
+    Friend WithEvents Label74 As System.Windows.Forms.Label
+    Friend WithEvents Label75 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Permitir_Agrupar_Titulos_Meses_Emissao_Diferentes As System.Windows.Forms.ComboBox
+    Friend WithEvents Label46 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Exibir_Cheques_Conciliacao As System.Windows.Forms.ComboBox
+    Friend WithEvents Label47 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Juros_Diferenca_Titulos_Agrupados As System.Windows.Forms.ComboBox
+    Friend WithEvents Label48 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Obrigar_Carteira_Manutencao_Dados As System.Windows.Forms.ComboBox
+    Friend WithEvents Label51 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Deduz_Desconto_Desdobramento_Custo_CP As System.Windows.Forms.ComboBox
+    Friend WithEvents Label50 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Deduz_Desconto_Desdobramento_Custo_CR As System.Windows.Forms.ComboBox
+    Friend WithEvents Label49 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Gerar_Boletos_Saldo_Zero As System.Windows.Forms.ComboBox
+    Friend WithEvents Label52 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Obrigatorio_Conta_Corrente_Transferencia_Cheques As System.Windows.Forms.ComboBox
+    Friend WithEvents Label53 As System.Windows.Forms.Label
+    Friend WithEvents gb_Cheques As System.Windows.Forms.GroupBox
+    Friend WithEvents txt_Conta_Corrente_Padrao_TRF_CHQ_Recebido As System.Windows.Forms.TextBox
+    Friend WithEvents Label60 As System.Windows.Forms.Label
+    Friend WithEvents btn_Conta_Corrente_Padrao_TRF_CHQ_Recebido As System.Windows.Forms.Button
+    Friend WithEvents lbl_Conta_Corrente_Padrao_TRF_CHQ_Recebido As System.Windows.Forms.Label
+    Friend WithEvents txt_Conta_Corrente_Padrao_TRF_CHQ_Emitido As System.Windows.Forms.TextBox
+    Friend WithEvents Label58 As System.Windows.Forms.Label
+    Friend WithEvents btn_Conta_Corrente_Padrao_TRF_CHQ_Emitido As System.Windows.Forms.Button
+    Friend WithEvents lbl_Conta_Corrente_Padrao_TRF_CHQ_Emitido As System.Windows.Forms.Label
+    Friend WithEvents txt_Conta_Corrente_Padrao_CHQ_Emitido As System.Windows.Forms.TextBox
+    Friend WithEvents Label54 As System.Windows.Forms.Label
+    Friend WithEvents btn_Conta_Corrente_Padrao_CHQ_Emitido As System.Windows.Forms.Button
+    Friend WithEvents lbl_Conta_Corrente_Padrao_CHQ_Emitido As System.Windows.Forms.Label
+    Friend WithEvents txt_Historico_CTB_Padrao_CHQ_Emitido As System.Windows.Forms.TextBox
+    Friend WithEvents Label56 As System.Windows.Forms.Label
+    Friend WithEvents btn_Historico_CTB_Padrao_CHQ_Emitido As System.Windows.Forms.Button
+    Friend WithEvents lbl_Historico_CTB_Padrao_CHQ_Emitido As System.Windows.Forms.Label
+    Friend WithEvents gb_PDV As System.Windows.Forms.GroupBox
+    Friend WithEvents cmb_Gerar_CR_Operadora_Cartao_Baixa_Via_TEF As System.Windows.Forms.ComboBox
+End Class

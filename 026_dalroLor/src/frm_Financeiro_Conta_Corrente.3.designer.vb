@@ -1,0 +1,51 @@
+Partial Class frm_Financeiro_Conta_Corrente
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label14 As Label
+    Friend WithEvents txt_PrMulta As TextBox
+    Friend WithEvents Label16 As Label
+    Friend WithEvents txt_PrDesconto As TextBox
+    Friend WithEvents Label17 As Label
+    Friend WithEvents txt_PrJuros As TextBox
+    Friend WithEvents Label18 As Label
+    Friend WithEvents txt_VlLimite As TextBox
+    Friend WithEvents Label19 As Label
+    Friend WithEvents txt_PrAcrescimo As TextBox
+    Friend WithEvents Label20 As Label
+    Friend WithEvents cmb_Ativo As ComboBox
+    Friend WithEvents Label21 As Label
+    Friend WithEvents cmb_GeraMovimento As ComboBox
+    Friend WithEvents Label22 As Label
+    Friend WithEvents txt_NrAgencia As TextBox
+    Friend WithEvents Label23 As Label
+    Friend WithEvents txt_NrAgencia_DV As TextBox
+    Friend WithEvents Label24 As Label
+    Friend WithEvents txt_NrConta As TextBox
+    Friend WithEvents Label25 As Label
+    Friend WithEvents txt_NrConta_DV As TextBox
+    Friend WithEvents Label12 As Label
+    Friend WithEvents cmb_FluxoCaixa As ComboBox
+    Friend WithEvents txt_Nome_Relatorio As TextBox
+    Friend WithEvents Label34 As Label
+    Friend WithEvents Label26 As Label
+    Friend WithEvents cmb_Transitoria As ComboBox
+    Friend WithEvents txt_Codigo As TextBox
+    Friend WithEvents lbl_Cod As Label
+    Friend WithEvents btn_Historico_Alteracoes As ToolStripButton
+    Friend WithEvents Label4 As Label
+    Friend WithEvents cmb_Conta_Adiantamento As ComboBox
+    Friend WithEvents Label5 As Label
+    Friend WithEvents cmb_Conta_Adiantamento_Cliente As ComboBox
+    Friend WithEvents Label8 As Label
+    Friend WithEvents cmb_Exibir_Todas_Filiais As ComboBox
+    Friend WithEvents Label122 As Label
+    Friend WithEvents txt_NrDias_Desconto_Boleto As TextBox
+    Friend WithEvents Label9 As Label
+    Friend WithEvents txt_NrRede_TEF As TextBox
+    Friend WithEvents btn_Copiar As ToolStripButton
+    Friend WithEvents pnl_Cabecalho As Panel
+    Friend WithEvents stb_Usuarios As StatusStrip
+    Friend WithEvents ed_DtCadastro As ToolStripStatusLabel
+    Friend WithEvents lbl_DtCadastro As ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Cadastro As ToolStripStatusLabel
+End Class

@@ -1,0 +1,53 @@
+Partial Class frm_Financeiro_DDA_Arquivo_Remessa
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents pnl_Titulos As System.Windows.Forms.Panel
+    Friend WithEvents tab_Contas_AReceber As System.Windows.Forms.TabPage
+    Friend WithEvents tab_Titulos As System.Windows.Forms.TabControl
+    Friend WithEvents btn_Gerar_Arquivo As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Todos As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Nenhum As System.Windows.Forms.ToolStripButton
+    Friend WithEvents lbl_Convenio As System.Windows.Forms.Label
+    Friend WithEvents btn_Convenio As System.Windows.Forms.Button
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents txt_Convenio As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Carteira As System.Windows.Forms.Label
+    Friend WithEvents btn_Carteira As System.Windows.Forms.Button
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents txt_Carteira As System.Windows.Forms.TextBox
+    Friend WithEvents dgv_Titulos As System.Windows.Forms.DataGridView
+    Friend WithEvents txt_DtInicial_Emissao As System.Windows.Forms.TextBox
+    Friend WithEvents txt_DtFinal_Emissao As System.Windows.Forms.TextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents btn_Imprimir As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents txt_Caminho_Arquivo As System.Windows.Forms.TextBox
+    Friend WithEvents btn_PesqArquivo As System.Windows.Forms.Button
+    Friend WithEvents fdb_DestinoArquivo As System.Windows.Forms.FolderBrowserDialog
+    Friend WithEvents chb_Exibir_Titulos_Gerados As System.Windows.Forms.CheckBox
+    Friend WithEvents txt_DtInicial_Pagamento As System.Windows.Forms.TextBox
+    Friend WithEvents txt_DtFinal_Pagamento As System.Windows.Forms.TextBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents X_GEROU_DDA As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents CD_LANCAMENTO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_CPFCNPJ_FORNECEDOR As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_FORNECEDOR As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_DOCUMENTO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_NOSSO_NUMERO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_FILIAL As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_CARTEIRA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_ID As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DT_EMISSAO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DT_VENCIMENTO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DT_GERACAO_REMESSA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_BANCO_FORNECEDOR As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_PARCELA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_PARCELA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_PARCELAS As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_BANCO_EMPRESA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_LINHA_DIGITAVEL As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents lblContaCorrente As Label
+End Class

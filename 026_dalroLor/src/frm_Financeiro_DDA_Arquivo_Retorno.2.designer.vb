@@ -1,0 +1,56 @@
+Partial Class frm_Financeiro_DDA_Arquivo_Retorno
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents BindingNavigatorCountItem As ToolStripLabel
+    Friend WithEvents BindingNavigatorMoveFirstItem As ToolStripButton
+    Friend WithEvents BindingNavigatorMovePreviousItem As ToolStripButton
+    Friend WithEvents BindingNavigatorSeparator As ToolStripSeparator
+    Friend WithEvents BindingNavigatorPositionItem As ToolStripTextBox
+    Friend WithEvents BindingNavigatorSeparator1 As ToolStripSeparator
+    Friend WithEvents BindingNavigatorMoveNextItem As ToolStripButton
+    Friend WithEvents BindingNavigatorMoveLastItem As ToolStripButton
+    Friend WithEvents BindingNavigatorSeparator2 As ToolStripSeparator
+    Friend WithEvents nav_Bar As BindingNavigator
+    Friend WithEvents ToolStripLabel1 As ToolStripLabel
+    Friend WithEvents btn_Ajuda As ToolStripButton
+    Friend WithEvents btn_Abrir As ToolStripButton
+    Friend WithEvents btn_Limpar As ToolStripButton
+    Friend WithEvents separador1 As ToolStripSeparator
+    Friend WithEvents ToolStripButton1 As ToolStripButton
+    Friend WithEvents ToolStripButton2 As ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+    Friend WithEvents ToolStripTextBox1 As ToolStripTextBox
+    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
+    Friend WithEvents ToolStripButton3 As ToolStripButton
+    Friend WithEvents ToolStripButton4 As ToolStripButton
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents btn_Sair As ToolStripButton
+    Friend WithEvents gb_Filtro As GroupBox
+    Friend WithEvents pnl_Titulos As Panel
+    Friend WithEvents tab_Contas_AReceber As TabPage
+    Friend WithEvents tab_Titulos As TabControl
+    Friend WithEvents btn_Importar_Retorno As ToolStripButton
+    Friend WithEvents ToolStripSeparator4 As ToolStripSeparator
+    Friend WithEvents lbl_Convenio As Label
+    Friend WithEvents btn_Carteira As Button
+    Friend WithEvents Label7 As Label
+    Friend WithEvents txt_Carteira As TextBox
+    Friend WithEvents cmb_Bancos As ToolStripComboBox
+    Friend WithEvents dgv_Titulos As DataGridView
+    Friend WithEvents lbl_Conta_CTB As Label
+    Friend WithEvents btn_Conta_CTB As Button
+    Friend WithEvents Label30 As Label
+    Friend WithEvents txt_Conta_CTB As TextBox
+    Friend WithEvents lbl_Historico As Label
+    Friend WithEvents btn_Historico As Button
+    Friend WithEvents Label5 As Label
+    Friend WithEvents txt_Historico As TextBox
+    Friend WithEvents lbl_Conta_Corrente As Label
+    Friend WithEvents btn_Conta_Corrente As Button
+    Friend WithEvents Label1 As Label
+    Friend WithEvents txt_Conta_Corrente As TextBox
+    Friend WithEvents lbl_Moeda As Label
+    Friend WithEvents btn_Moeda As Button
+    Friend WithEvents Label20 As Label
+    Friend WithEvents txt_Moeda As TextBox
+End Class

@@ -1,0 +1,4 @@
+Partial Class frm_Financeiro_Manutencao
+    Inherits System.Windows.Forms.Form
+
+End Class

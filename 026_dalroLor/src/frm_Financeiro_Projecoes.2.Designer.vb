@@ -1,0 +1,61 @@
+Partial Class frm_Financeiro_Projecoes
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents bar_Menu As System.Windows.Forms.ToolStrip
+    Friend WithEvents btn_Novo As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Editar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Excluir As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Pesquisar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Imprimir As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Salvar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Cancelar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Ajuda As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Informacao As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Sair As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Detalhamento As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents btn_Detalhamento_Parcelas As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Importar_Doc As System.Windows.Forms.ToolStripButton
+    Friend WithEvents stb_Usuarios As System.Windows.Forms.StatusStrip
+    Friend WithEvents ed_DtCadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_DtCadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Cadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_Usuario As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_DtAtualizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_DtAtualizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Atualizou As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_UsuarioAt As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents btn_Historico_Alteracoes As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Gerar_Contas_APagar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Copiar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Custos As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Autorizar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Reprovar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ed_DtAutorizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_DtAutorizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Autorizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_Usuario_Autorizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_DtReprovacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_DtReprovacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Reprovacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_Usuario_Reprovacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents pnl_principal As System.Windows.Forms.Panel
+    Friend WithEvents pnl_referente As System.Windows.Forms.Panel
+    Friend WithEvents txt_Referente As System.Windows.Forms.TextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents pnl_obs As System.Windows.Forms.Panel
+    Friend WithEvents txt_OBS As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents pnl_status As System.Windows.Forms.Panel
+    Friend WithEvents txt_DsStatus As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Status As System.Windows.Forms.Label
+    Friend WithEvents pnl_vltitulo As System.Windows.Forms.Panel
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+
+End Class

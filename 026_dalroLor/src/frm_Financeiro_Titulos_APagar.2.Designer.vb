@@ -1,0 +1,49 @@
+Partial Public Class frm_Financeiro_Titulos_APagar
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents bar_Menu As System.Windows.Forms.ToolStrip
+    Friend WithEvents btn_Novo As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Editar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Excluir As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Pesquisar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Imprimir As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Salvar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Cancelar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Ajuda As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Informacao As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Sair As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents btn_Detalhamento As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents lbl_Fornecedor As System.Windows.Forms.Label
+    Friend WithEvents btn_Fornecedor As System.Windows.Forms.Button
+    Friend WithEvents txt_Fornecedor As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Filial As System.Windows.Forms.Label
+    Friend WithEvents btn_Filial As System.Windows.Forms.Button
+    Friend WithEvents txt_Filial As System.Windows.Forms.TextBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents txt_Documento As System.Windows.Forms.TextBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents txt_Especie As System.Windows.Forms.TextBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Carteira As System.Windows.Forms.Label
+    Friend WithEvents btn_Carteira As System.Windows.Forms.Button
+    Friend WithEvents txt_Carteira As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_FrPagto As System.Windows.Forms.Label
+    Friend WithEvents btn_FrPagto As System.Windows.Forms.Button
+    Friend WithEvents txt_FrPagto As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Portador As System.Windows.Forms.Label
+    Friend WithEvents btn_Portador As System.Windows.Forms.Button
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents txt_Portador As System.Windows.Forms.TextBox
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents txt_NFE As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents btn_Detalhamento_Parcelas As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_IntegracaoContabil As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+End Class

@@ -1,0 +1,51 @@
+Partial Class frm_Financeiro_Titulos_APagar_Parcelas
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ed_Fornecedor As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents panel_Grid As System.Windows.Forms.Panel
+    Friend WithEvents ed_VlTotal As System.Windows.Forms.TextBox
+    Friend WithEvents dgv_Detalhamento As System.Windows.Forms.DataGridView
+    Friend WithEvents NR_PARCELA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DT_VENCIMENTO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DT_ACEITE_BOLETO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_PARCELA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents pnl_CC_Analise_Credito As System.Windows.Forms.Panel
+    Friend WithEvents txt_Conta_Corrente_Analise_Credito As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Conta_Corrente_Analise_Credito As System.Windows.Forms.Label
+    Friend WithEvents btn_Conta_Corrente_Analise_Credito As System.Windows.Forms.Button
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents pnl_Observacoes As System.Windows.Forms.Panel
+    Friend WithEvents txt_OBS As System.Windows.Forms.TextBox
+    Friend WithEvents label_Obs As System.Windows.Forms.Label
+    Friend WithEvents pnl_Linha_Digitavel As System.Windows.Forms.Panel
+    Friend WithEvents txt_LinhaDigitavel As System.Windows.Forms.TextBox
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents pnl_Codigo_Barras As System.Windows.Forms.Panel
+    Friend WithEvents txt_CodBarrasBoleto As System.Windows.Forms.TextBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents pnl_Nr_Bordero As System.Windows.Forms.Panel
+    Friend WithEvents txt_NumeroBordero As System.Windows.Forms.TextBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents pnl_Dt_Aceite As System.Windows.Forms.Panel
+    Friend WithEvents txt_DtAceite_Boleto As System.Windows.Forms.TextBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents pnl_Dt_Vencimento As System.Windows.Forms.Panel
+    Friend WithEvents dtp_Vencimento As System.Windows.Forms.DateTimePicker
+    Friend WithEvents txt_DtVencimento As System.Windows.Forms.TextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents pnl_Parcela As System.Windows.Forms.Panel
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents txt_VlParcela As System.Windows.Forms.TextBox
+    Friend WithEvents pnl_Vl_Parcela_Moeda As System.Windows.Forms.Panel
+    Friend WithEvents lab_VlParcela_Moeda As System.Windows.Forms.Label
+    Friend WithEvents txt_VlParcela_Moeda As System.Windows.Forms.TextBox
+    Friend WithEvents pnl_Nr_Parcela As System.Windows.Forms.Panel
+    Friend WithEvents ed_NrParcela As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents txtCodReceita As System.Windows.Forms.TextBox
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents dtp_Pagamento As DateTimePicker
+End Class

@@ -1,0 +1,1187 @@
+Partial Class frm_Financeiro_Titulos_AReceber_Parcelas
+    Inherits System.Windows.Forms.Form
+
+    'OBSERVAÇÃO: O procedimento a seguir é necessário para o Windows Form Designer
+    'Pode ser modificado usando o Windows Form Designer.  
+    'Não o modifique usando o editor de códigos.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frm_Financeiro_Titulos_AReceber_Parcelas))
+        Dim DataGridViewCellStyle1 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle2 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle3 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle4 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Me.StatusStrip1 = New System.Windows.Forms.StatusStrip()
+        Me.st_Status = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.Nav_Bar = New System.Windows.Forms.BindingNavigator(Me.components)
+        Me.BindingNavigatorCountItem = New System.Windows.Forms.ToolStripLabel()
+        Me.btn_Novo = New System.Windows.Forms.ToolStripButton()
+        Me.btn_Editar = New System.Windows.Forms.ToolStripButton()
+        Me.btn_Excluir = New System.Windows.Forms.ToolStripButton()
+        Me.btn_Excluir_Multiplo = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator3 = New System.Windows.Forms.ToolStripSeparator()
+        Me.btn_Imprimir = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator2 = New System.Windows.Forms.ToolStripSeparator()
+        Me.btn_Salvar = New System.Windows.Forms.ToolStripButton()
+        Me.btn_Cancelar = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator4 = New System.Windows.Forms.ToolStripSeparator()
+        Me.btn_Ajuda = New System.Windows.Forms.ToolStripButton()
+        Me.btn_Informacao = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator5 = New System.Windows.Forms.ToolStripSeparator()
+        Me.btn_Sair = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator6 = New System.Windows.Forms.ToolStripSeparator()
+        Me.btn_GerarParcelas = New System.Windows.Forms.ToolStripButton()
+        Me.BindingNavigatorMoveFirstItem = New System.Windows.Forms.ToolStripButton()
+        Me.BindingNavigatorMovePreviousItem = New System.Windows.Forms.ToolStripButton()
+        Me.BindingNavigatorSeparator = New System.Windows.Forms.ToolStripSeparator()
+        Me.BindingNavigatorPositionItem = New System.Windows.Forms.ToolStripTextBox()
+        Me.BindingNavigatorSeparator1 = New System.Windows.Forms.ToolStripSeparator()
+        Me.BindingNavigatorMoveNextItem = New System.Windows.Forms.ToolStripButton()
+        Me.BindingNavigatorMoveLastItem = New System.Windows.Forms.ToolStripButton()
+        Me.BindingNavigatorSeparator2 = New System.Windows.Forms.ToolStripSeparator()
+        Me.btn_Custos = New System.Windows.Forms.ToolStripButton()
+        Me.btn_Historico_Alteracoes = New System.Windows.Forms.ToolStripButton()
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox()
+        Me.lbl_ID = New System.Windows.Forms.Label()
+        Me.ed_VlLancamento = New System.Windows.Forms.TextBox()
+        Me.Label21 = New System.Windows.Forms.Label()
+        Me.lab_FrPagto = New System.Windows.Forms.Label()
+        Me.lab_Carteira = New System.Windows.Forms.Label()
+        Me.ed_FrPagto = New System.Windows.Forms.TextBox()
+        Me.Label9 = New System.Windows.Forms.Label()
+        Me.ed_Carteira = New System.Windows.Forms.TextBox()
+        Me.Label5 = New System.Windows.Forms.Label()
+        Me.ed_Usuario = New System.Windows.Forms.TextBox()
+        Me.ed_Lancamento = New System.Windows.Forms.TextBox()
+        Me.Label17 = New System.Windows.Forms.Label()
+        Me.ed_DtEntrada = New System.Windows.Forms.TextBox()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.Label14 = New System.Windows.Forms.Label()
+        Me.Label11 = New System.Windows.Forms.Label()
+        Me.ed_Especie = New System.Windows.Forms.TextBox()
+        Me.Label6 = New System.Windows.Forms.Label()
+        Me.ed_Documento = New System.Windows.Forms.TextBox()
+        Me.lab_Cliente = New System.Windows.Forms.Label()
+        Me.Label7 = New System.Windows.Forms.Label()
+        Me.ed_Cliente = New System.Windows.Forms.TextBox()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.GroupBox2 = New System.Windows.Forms.GroupBox()
+        Me.Panel9 = New System.Windows.Forms.Panel()
+        Me.txt_OBS = New System.Windows.Forms.TextBox()
+        Me.Label24 = New System.Windows.Forms.Label()
+        Me.PanelCaixa = New System.Windows.Forms.Panel()
+        Me.txtCaixa = New System.Windows.Forms.TextBox()
+        Me.LabelCaixa = New System.Windows.Forms.Label()
+        Me.btnCaixa = New System.Windows.Forms.Button()
+        Me.lblCaixa = New System.Windows.Forms.Label()
+        Me.Panel7 = New System.Windows.Forms.Panel()
+        Me.txt_NumeroBordero = New System.Windows.Forms.TextBox()
+        Me.Label12 = New System.Windows.Forms.Label()
+        Me.Panel6 = New System.Windows.Forms.Panel()
+        Me.txt_DtVencimento = New System.Windows.Forms.TextBox()
+        Me.Label10 = New System.Windows.Forms.Label()
+        Me.dtp_Vencimento = New System.Windows.Forms.DateTimePicker()
+        Me.Panel5 = New System.Windows.Forms.Panel()
+        Me.txt_VlParcela = New System.Windows.Forms.TextBox()
+        Me.Label4 = New System.Windows.Forms.Label()
+        Me.Panel4 = New System.Windows.Forms.Panel()
+        Me.txt_VlParcela_Moeda = New System.Windows.Forms.TextBox()
+        Me.lab_VlParcela_Moeda = New System.Windows.Forms.Label()
+        Me.Panel3 = New System.Windows.Forms.Panel()
+        Me.txt_Carteira = New System.Windows.Forms.TextBox()
+        Me.Label8 = New System.Windows.Forms.Label()
+        Me.btn_Carteira = New System.Windows.Forms.Button()
+        Me.lbl_Carteira = New System.Windows.Forms.Label()
+        Me.Panel2 = New System.Windows.Forms.Panel()
+        Me.ed_NrParcela = New System.Windows.Forms.TextBox()
+        Me.Label3 = New System.Windows.Forms.Label()
+        Me.stb_Usuarios = New System.Windows.Forms.StatusStrip()
+        Me.ed_DtCadastro = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.lbl_DtCadastro = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.ed_Usuario_Cadastro = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.lbl_Usuario = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.ed_DtAtualizacao = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.lbl_DtAtualizacao = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.ed_Usuario_Atualizou = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.lbl_UsuarioAt = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.Panel1 = New System.Windows.Forms.Panel()
+        Me.ed_VlTotal = New System.Windows.Forms.TextBox()
+        Me.dgv_Detalhamento = New System.Windows.Forms.DataGridView()
+        Me.NR_PARCELA = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.DT_VENCIMENTO = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.VL_PARCELA = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.X_GEROU_REMESSA = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.DS_LOGIN_REMESSA = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.DT_GERACAO_REMESSA = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.DS_CONVENIO = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.X_BOLETO_AGRUPADO = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.StatusStrip1.SuspendLayout()
+        CType(Me.Nav_Bar, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.Nav_Bar.SuspendLayout()
+        Me.GroupBox1.SuspendLayout()
+        Me.GroupBox2.SuspendLayout()
+        Me.Panel9.SuspendLayout()
+        Me.PanelCaixa.SuspendLayout()
+        Me.Panel7.SuspendLayout()
+        Me.Panel6.SuspendLayout()
+        Me.Panel5.SuspendLayout()
+        Me.Panel4.SuspendLayout()
+        Me.Panel3.SuspendLayout()
+        Me.Panel2.SuspendLayout()
+        Me.stb_Usuarios.SuspendLayout()
+        Me.Panel1.SuspendLayout()
+        CType(Me.dgv_Detalhamento, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'StatusStrip1
+        '
+        Me.StatusStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.st_Status})
+        Me.StatusStrip1.Location = New System.Drawing.Point(0, 638)
+        Me.StatusStrip1.Name = "StatusStrip1"
+        Me.StatusStrip1.Size = New System.Drawing.Size(979, 22)
+        Me.StatusStrip1.TabIndex = 5
+        Me.StatusStrip1.Text = "StatusStrip1"
+        '
+        'st_Status
+        '
+        Me.st_Status.AutoSize = False
+        Me.st_Status.Name = "st_Status"
+        Me.st_Status.Size = New System.Drawing.Size(500, 17)
+        Me.st_Status.Text = "Status"
+        Me.st_Status.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Nav_Bar
+        '
+        Me.Nav_Bar.AddNewItem = Nothing
+        Me.Nav_Bar.BackColor = System.Drawing.SystemColors.ButtonFace
+        Me.Nav_Bar.CountItem = Me.BindingNavigatorCountItem
+        Me.Nav_Bar.DeleteItem = Nothing
+        Me.Nav_Bar.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.btn_Novo, Me.btn_Editar, Me.btn_Excluir, Me.btn_Excluir_Multiplo, Me.ToolStripSeparator3, Me.btn_Imprimir, Me.ToolStripSeparator2, Me.btn_Salvar, Me.btn_Cancelar, Me.ToolStripSeparator4, Me.btn_Ajuda, Me.btn_Informacao, Me.ToolStripSeparator5, Me.btn_Sair, Me.ToolStripSeparator6, Me.btn_GerarParcelas, Me.BindingNavigatorMoveFirstItem, Me.BindingNavigatorMovePreviousItem, Me.BindingNavigatorSeparator, Me.BindingNavigatorPositionItem, Me.BindingNavigatorCountItem, Me.BindingNavigatorSeparator1, Me.BindingNavigatorMoveNextItem, Me.BindingNavigatorMoveLastItem, Me.BindingNavigatorSeparator2, Me.btn_Custos, Me.btn_Historico_Alteracoes})
+        Me.Nav_Bar.Location = New System.Drawing.Point(0, 0)
+        Me.Nav_Bar.MoveFirstItem = Me.BindingNavigatorMoveFirstItem
+        Me.Nav_Bar.MoveLastItem = Me.BindingNavigatorMoveLastItem
+        Me.Nav_Bar.MoveNextItem = Me.BindingNavigatorMoveNextItem
+        Me.Nav_Bar.MovePreviousItem = Me.BindingNavigatorMovePreviousItem
+        Me.Nav_Bar.Name = "Nav_Bar"
+        Me.Nav_Bar.PositionItem = Me.BindingNavigatorPositionItem
+        Me.Nav_Bar.Size = New System.Drawing.Size(979, 25)
+        Me.Nav_Bar.TabIndex = 0
+        '
+        'BindingNavigatorCountItem
+        '
+        Me.BindingNavigatorCountItem.Name = "BindingNavigatorCountItem"
+        Me.BindingNavigatorCountItem.Size = New System.Drawing.Size(35, 22)
+        Me.BindingNavigatorCountItem.Text = "of {0}"
+        Me.BindingNavigatorCountItem.ToolTipText = "Total de Registros Encontrados"
+        '
+        'btn_Novo
+        '
+        Me.btn_Novo.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.btn_Novo.Image = CType(resources.GetObject("btn_Novo.Image"), System.Drawing.Image)
+        Me.btn_Novo.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btn_Novo.Name = "btn_Novo"
+        Me.btn_Novo.Size = New System.Drawing.Size(23, 22)
+        Me.btn_Novo.Text = "ToolStripButton1"
+        '
+        'btn_Editar
+        '
+        Me.btn_Editar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.btn_Editar.Image = CType(resources.GetObject("btn_Editar.Image"), System.Drawing.Image)
+        Me.btn_Editar.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btn_Editar.Name = "btn_Editar"
+        Me.btn_Editar.Size = New System.Drawing.Size(23, 22)
+        Me.btn_Editar.Text = "ToolStripButton2"
+        '
+        'btn_Excluir
+        '
+        Me.btn_Excluir.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.btn_Excluir.Image = CType(resources.GetObject("btn_Excluir.Image"), System.Drawing.Image)
+        Me.btn_Excluir.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btn_Excluir.Name = "btn_Excluir"
+        Me.btn_Excluir.Size = New System.Drawing.Size(23, 22)
+        Me.btn_Excluir.Text = "ToolStripButton3"
+        '
+        'btn_Excluir_Multiplo
+        '
+        Me.btn_Excluir_Multiplo.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.btn_Excluir_Multiplo.Image = CType(resources.GetObject("btn_Excluir_Multiplo.Image"), System.Drawing.Image)
+        Me.btn_Excluir_Multiplo.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btn_Excluir_Multiplo.Name = "btn_Excluir_Multiplo"
+        Me.btn_Excluir_Multiplo.Size = New System.Drawing.Size(23, 22)
+        Me.btn_Excluir_Multiplo.ToolTipText = "Excluir Todas as Parcelas Financeiras"
+        '
+        'ToolStripSeparator3
+        '
+        Me.ToolStripSeparator3.Name = "ToolStripSeparator3"
+        Me.ToolStripSeparator3.Size = New System.Drawing.Size(6, 25)
+        '
+        'btn_Imprimir
+        '
+        Me.btn_Imprimir.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.btn_Imprimir.Image = CType(resources.GetObject("btn_Imprimir.Image"), System.Drawing.Image)
+        Me.btn_Imprimir.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btn_Imprimir.Name = "btn_Imprimir"
+        Me.btn_Imprimir.Size = New System.Drawing.Size(23, 22)
+        Me.btn_Imprimir.Text = "ToolStripButton6"
+        '
+        'ToolStripSeparator2
+        '
+        Me.ToolStripSeparator2.Name = "ToolStripSeparator2"
+        Me.ToolStripSeparator2.Size = New System.Drawing.Size(6, 25)
+        '
+        'btn_Salvar
+        '
+        Me.btn_Salvar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.btn_Salvar.Image = CType(resources.GetObject("btn_Salvar.Image"), System.Drawing.Image)
+        Me.btn_Salvar.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btn_Salvar.Name = "btn_Salvar"
+        Me.btn_Salvar.Size = New System.Drawing.Size(23, 22)
+        Me.btn_Salvar.Text = "ToolStripButton7"
+        '
+        'btn_Cancelar
+        '
+        Me.btn_Cancelar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.btn_Cancelar.Image = CType(resources.GetObject("btn_Cancelar.Image"), System.Drawing.Image)
+        Me.btn_Cancelar.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btn_Cancelar.Name = "btn_Cancelar"
+        Me.btn_Cancelar.Size = New System.Drawing.Size(23, 22)
+        Me.btn_Cancelar.Text = "ToolStripButton8"
+        '
+        'ToolStripSeparator4
+        '
+        Me.ToolStripSeparator4.Name = "ToolStripSeparator4"
+        Me.ToolStripSeparator4.Size = New System.Drawing.Size(6, 25)
+        '
+        'btn_Ajuda
+        '
+        Me.btn_Ajuda.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.btn_Ajuda.Image = CType(resources.GetObject("btn_Ajuda.Image"), System.Drawing.Image)
+        Me.btn_Ajuda.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btn_Ajuda.Name = "btn_Ajuda"
+        Me.btn_Ajuda.Size = New System.Drawing.Size(23, 22)
+        Me.btn_Ajuda.Text = "ToolStripButton4"
+        '
+        'btn_Informacao
+        '
+        Me.btn_Informacao.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.btn_Informacao.Image = CType(resources.GetObject("btn_Informacao.Image"), System.Drawing.Image)
+        Me.btn_Informacao.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btn_Informacao.Name = "btn_Informacao"
+        Me.btn_Informacao.Size = New System.Drawing.Size(23, 22)
+        Me.btn_Informacao.Text = "ToolStripButton9"
+        '
+        'ToolStripSeparator5
+        '
+        Me.ToolStripSeparator5.Name = "ToolStripSeparator5"
+        Me.ToolStripSeparator5.Size = New System.Drawing.Size(6, 25)
+        '
+        'btn_Sair
+        '
+        Me.btn_Sair.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.btn_Sair.Image = CType(resources.GetObject("btn_Sair.Image"), System.Drawing.Image)
+        Me.btn_Sair.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btn_Sair.Name = "btn_Sair"
+        Me.btn_Sair.Size = New System.Drawing.Size(23, 22)
+        Me.btn_Sair.Text = "ToolStripButton4"
+        '
+        'ToolStripSeparator6
+        '
+        Me.ToolStripSeparator6.Name = "ToolStripSeparator6"
+        Me.ToolStripSeparator6.Size = New System.Drawing.Size(6, 25)
+        '
+        'btn_GerarParcelas
+        '
+        Me.btn_GerarParcelas.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.btn_GerarParcelas.Image = CType(resources.GetObject("btn_GerarParcelas.Image"), System.Drawing.Image)
+        Me.btn_GerarParcelas.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btn_GerarParcelas.Name = "btn_GerarParcelas"
+        Me.btn_GerarParcelas.Size = New System.Drawing.Size(23, 22)
+        Me.btn_GerarParcelas.ToolTipText = "Gerar Parcelas Conforme a Forma de Pagamento"
+        '
+        'BindingNavigatorMoveFirstItem
+        '
+        Me.BindingNavigatorMoveFirstItem.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.BindingNavigatorMoveFirstItem.Image = CType(resources.GetObject("BindingNavigatorMoveFirstItem.Image"), System.Drawing.Image)
+        Me.BindingNavigatorMoveFirstItem.Name = "BindingNavigatorMoveFirstItem"
+        Me.BindingNavigatorMoveFirstItem.RightToLeftAutoMirrorImage = True
+        Me.BindingNavigatorMoveFirstItem.Size = New System.Drawing.Size(23, 22)
+        Me.BindingNavigatorMoveFirstItem.Text = "Move first"
+        '
+        'BindingNavigatorMovePreviousItem
+        '
+        Me.BindingNavigatorMovePreviousItem.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.BindingNavigatorMovePreviousItem.Image = CType(resources.GetObject("BindingNavigatorMovePreviousItem.Image"), System.Drawing.Image)
+        Me.BindingNavigatorMovePreviousItem.Name = "BindingNavigatorMovePreviousItem"
+        Me.BindingNavigatorMovePreviousItem.RightToLeftAutoMirrorImage = True
+        Me.BindingNavigatorMovePreviousItem.Size = New System.Drawing.Size(23, 22)
+        Me.BindingNavigatorMovePreviousItem.Text = "Move previous"
+        '
+        'BindingNavigatorSeparator
+        '
+        Me.BindingNavigatorSeparator.Name = "BindingNavigatorSeparator"
+        Me.BindingNavigatorSeparator.Size = New System.Drawing.Size(6, 25)
+        '
+        'BindingNavigatorPositionItem
+        '
+        Me.BindingNavigatorPositionItem.AccessibleName = "Position"
+        Me.BindingNavigatorPositionItem.AutoSize = False
+        Me.BindingNavigatorPositionItem.Name = "BindingNavigatorPositionItem"
+        Me.BindingNavigatorPositionItem.Size = New System.Drawing.Size(58, 21)
+        Me.BindingNavigatorPositionItem.Text = "0"
+        Me.BindingNavigatorPositionItem.TextBoxTextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.BindingNavigatorPositionItem.ToolTipText = "Posição Atual"
+        '
+        'BindingNavigatorSeparator1
+        '
+        Me.BindingNavigatorSeparator1.Name = "BindingNavigatorSeparator1"
+        Me.BindingNavigatorSeparator1.Size = New System.Drawing.Size(6, 25)
+        '
+        'BindingNavigatorMoveNextItem
+        '
+        Me.BindingNavigatorMoveNextItem.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.BindingNavigatorMoveNextItem.Image = CType(resources.GetObject("BindingNavigatorMoveNextItem.Image"), System.Drawing.Image)
+        Me.BindingNavigatorMoveNextItem.Name = "BindingNavigatorMoveNextItem"
+        Me.BindingNavigatorMoveNextItem.RightToLeftAutoMirrorImage = True
+        Me.BindingNavigatorMoveNextItem.Size = New System.Drawing.Size(23, 22)
+        Me.BindingNavigatorMoveNextItem.Text = "Move next"
+        '
+        'BindingNavigatorMoveLastItem
+        '
+        Me.BindingNavigatorMoveLastItem.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.BindingNavigatorMoveLastItem.Image = CType(resources.GetObject("BindingNavigatorMoveLastItem.Image"), System.Drawing.Image)
+        Me.BindingNavigatorMoveLastItem.Name = "BindingNavigatorMoveLastItem"
+        Me.BindingNavigatorMoveLastItem.RightToLeftAutoMirrorImage = True
+        Me.BindingNavigatorMoveLastItem.Size = New System.Drawing.Size(23, 22)
+        Me.BindingNavigatorMoveLastItem.Text = "Move last"
+        '
+        'BindingNavigatorSeparator2
+        '
+        Me.BindingNavigatorSeparator2.Name = "BindingNavigatorSeparator2"
+        Me.BindingNavigatorSeparator2.Size = New System.Drawing.Size(6, 25)
+        '
+        'btn_Custos
+        '
+        Me.btn_Custos.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.btn_Custos.Image = CType(resources.GetObject("btn_Custos.Image"), System.Drawing.Image)
+        Me.btn_Custos.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btn_Custos.Name = "btn_Custos"
+        Me.btn_Custos.Size = New System.Drawing.Size(23, 22)
+        Me.btn_Custos.Text = "Desdobramento de Custos"
+        '
+        'btn_Historico_Alteracoes
+        '
+        Me.btn_Historico_Alteracoes.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.btn_Historico_Alteracoes.Image = CType(resources.GetObject("btn_Historico_Alteracoes.Image"), System.Drawing.Image)
+        Me.btn_Historico_Alteracoes.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btn_Historico_Alteracoes.Name = "btn_Historico_Alteracoes"
+        Me.btn_Historico_Alteracoes.Size = New System.Drawing.Size(23, 22)
+        Me.btn_Historico_Alteracoes.ToolTipText = "Log / Histórico de Alterações"
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.Controls.Add(Me.ed_Lancamento)
+        Me.GroupBox1.Controls.Add(Me.lbl_ID)
+        Me.GroupBox1.Controls.Add(Me.ed_VlLancamento)
+        Me.GroupBox1.Controls.Add(Me.Label21)
+        Me.GroupBox1.Controls.Add(Me.lab_FrPagto)
+        Me.GroupBox1.Controls.Add(Me.lab_Carteira)
+        Me.GroupBox1.Controls.Add(Me.ed_FrPagto)
+        Me.GroupBox1.Controls.Add(Me.Label9)
+        Me.GroupBox1.Controls.Add(Me.ed_Carteira)
+        Me.GroupBox1.Controls.Add(Me.Label5)
+        Me.GroupBox1.Controls.Add(Me.ed_Usuario)
+        Me.GroupBox1.Controls.Add(Me.Label17)
+        Me.GroupBox1.Controls.Add(Me.ed_DtEntrada)
+        Me.GroupBox1.Controls.Add(Me.Label2)
+        Me.GroupBox1.Controls.Add(Me.Label14)
+        Me.GroupBox1.Controls.Add(Me.Label11)
+        Me.GroupBox1.Controls.Add(Me.ed_Especie)
+        Me.GroupBox1.Controls.Add(Me.Label6)
+        Me.GroupBox1.Controls.Add(Me.ed_Documento)
+        Me.GroupBox1.Controls.Add(Me.lab_Cliente)
+        Me.GroupBox1.Controls.Add(Me.Label7)
+        Me.GroupBox1.Controls.Add(Me.ed_Cliente)
+        Me.GroupBox1.Controls.Add(Me.Label1)
+        Me.GroupBox1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.GroupBox1.Location = New System.Drawing.Point(0, 25)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Size = New System.Drawing.Size(979, 158)
+        Me.GroupBox1.TabIndex = 0
+        Me.GroupBox1.TabStop = False
+        Me.GroupBox1.Text = "Dados do Lançamento"
+        '
+        'lbl_ID
+        '
+        Me.lbl_ID.AutoSize = True
+        Me.lbl_ID.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl_ID.Location = New System.Drawing.Point(214, 24)
+        Me.lbl_ID.Name = "lbl_ID"
+        Me.lbl_ID.Size = New System.Drawing.Size(42, 13)
+        Me.lbl_ID.TabIndex = 81
+        Me.lbl_ID.Text = "00000"
+        '
+        'ed_VlLancamento
+        '
+        Me.ed_VlLancamento.BackColor = System.Drawing.SystemColors.Window
+        Me.ed_VlLancamento.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ed_VlLancamento.Location = New System.Drawing.Point(392, 85)
+        Me.ed_VlLancamento.Name = "ed_VlLancamento"
+        Me.ed_VlLancamento.Size = New System.Drawing.Size(101, 21)
+        Me.ed_VlLancamento.TabIndex = 5
+        Me.ed_VlLancamento.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        '
+        'Label21
+        '
+        Me.Label21.AutoSize = True
+        Me.Label21.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label21.Location = New System.Drawing.Point(392, 69)
+        Me.Label21.Name = "Label21"
+        Me.Label21.Size = New System.Drawing.Size(68, 13)
+        Me.Label21.TabIndex = 77
+        Me.Label21.Text = "Valor Total"
+        '
+        'lab_FrPagto
+        '
+        Me.lab_FrPagto.AutoSize = True
+        Me.lab_FrPagto.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lab_FrPagto.Location = New System.Drawing.Point(214, 137)
+        Me.lab_FrPagto.Name = "lab_FrPagto"
+        Me.lab_FrPagto.Size = New System.Drawing.Size(136, 13)
+        Me.lab_FrPagto.TabIndex = 75
+        Me.lab_FrPagto.Text = "FORMA DE PAGAMENTO"
+        '
+        'lab_Carteira
+        '
+        Me.lab_Carteira.AutoSize = True
+        Me.lab_Carteira.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lab_Carteira.Location = New System.Drawing.Point(214, 113)
+        Me.lab_Carteira.Name = "lab_Carteira"
+        Me.lab_Carteira.Size = New System.Drawing.Size(64, 13)
+        Me.lab_Carteira.TabIndex = 74
+        Me.lab_Carteira.Text = "CARTEIRA"
+        '
+        'ed_FrPagto
+        '
+        Me.ed_FrPagto.BackColor = System.Drawing.SystemColors.Window
+        Me.ed_FrPagto.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ed_FrPagto.Location = New System.Drawing.Point(143, 133)
+        Me.ed_FrPagto.Name = "ed_FrPagto"
+        Me.ed_FrPagto.Size = New System.Drawing.Size(60, 21)
+        Me.ed_FrPagto.TabIndex = 8
+        Me.ed_FrPagto.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'Label9
+        '
+        Me.Label9.AutoSize = True
+        Me.Label9.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label9.Location = New System.Drawing.Point(34, 137)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Size = New System.Drawing.Size(96, 13)
+        Me.Label9.TabIndex = 72
+        Me.Label9.Text = "Forma de Pagto"
+        '
+        'ed_Carteira
+        '
+        Me.ed_Carteira.BackColor = System.Drawing.SystemColors.Window
+        Me.ed_Carteira.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ed_Carteira.Location = New System.Drawing.Point(143, 109)
+        Me.ed_Carteira.Name = "ed_Carteira"
+        Me.ed_Carteira.Size = New System.Drawing.Size(60, 21)
+        Me.ed_Carteira.TabIndex = 7
+        Me.ed_Carteira.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'Label5
+        '
+        Me.Label5.AutoSize = True
+        Me.Label5.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label5.Location = New System.Drawing.Point(77, 113)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(53, 13)
+        Me.Label5.TabIndex = 70
+        Me.Label5.Text = "Carteira"
+        '
+        'ed_Usuario
+        '
+        Me.ed_Usuario.BackColor = System.Drawing.SystemColors.Window
+        Me.ed_Usuario.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ed_Usuario.Location = New System.Drawing.Point(501, 85)
+        Me.ed_Usuario.Name = "ed_Usuario"
+        Me.ed_Usuario.Size = New System.Drawing.Size(295, 21)
+        Me.ed_Usuario.TabIndex = 6
+        '
+        'ed_Lancamento
+        '
+        Me.ed_Lancamento.BackColor = System.Drawing.SystemColors.Window
+        Me.ed_Lancamento.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ed_Lancamento.Location = New System.Drawing.Point(143, 20)
+        Me.ed_Lancamento.Name = "ed_Lancamento"
+        Me.ed_Lancamento.Size = New System.Drawing.Size(60, 21)
+        Me.ed_Lancamento.TabIndex = 0
+        Me.ed_Lancamento.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'Label17
+        '
+        Me.Label17.AutoSize = True
+        Me.Label17.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label17.Location = New System.Drawing.Point(143, 69)
+        Me.Label17.Name = "Label17"
+        Me.Label17.Size = New System.Drawing.Size(51, 13)
+        Me.Label17.TabIndex = 66
+        Me.Label17.Text = "Número"
+        '
+        'ed_DtEntrada
+        '
+        Me.ed_DtEntrada.BackColor = System.Drawing.SystemColors.Window
+        Me.ed_DtEntrada.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ed_DtEntrada.Location = New System.Drawing.Point(286, 85)
+        Me.ed_DtEntrada.Name = "ed_DtEntrada"
+        Me.ed_DtEntrada.Size = New System.Drawing.Size(100, 21)
+        Me.ed_DtEntrada.TabIndex = 4
+        Me.ed_DtEntrada.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label2.Location = New System.Drawing.Point(502, 69)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(53, 13)
+        Me.Label2.TabIndex = 63
+        Me.Label2.Text = "Usuário "
+        '
+        'Label14
+        '
+        Me.Label14.AutoSize = True
+        Me.Label14.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label14.Location = New System.Drawing.Point(286, 69)
+        Me.Label14.Name = "Label14"
+        Me.Label14.Size = New System.Drawing.Size(81, 13)
+        Me.Label14.TabIndex = 62
+        Me.Label14.Text = "Data Entrada"
+        '
+        'Label11
+        '
+        Me.Label11.AutoSize = True
+        Me.Label11.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label11.Location = New System.Drawing.Point(214, 69)
+        Me.Label11.Name = "Label11"
+        Me.Label11.Size = New System.Drawing.Size(49, 13)
+        Me.Label11.TabIndex = 59
+        Me.Label11.Text = "Espécie"
+        '
+        'ed_Especie
+        '
+        Me.ed_Especie.BackColor = System.Drawing.SystemColors.Window
+        Me.ed_Especie.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ed_Especie.Location = New System.Drawing.Point(214, 85)
+        Me.ed_Especie.Name = "ed_Especie"
+        Me.ed_Especie.Size = New System.Drawing.Size(60, 21)
+        Me.ed_Especie.TabIndex = 3
+        Me.ed_Especie.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'Label6
+        '
+        Me.Label6.AutoSize = True
+        Me.Label6.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label6.Location = New System.Drawing.Point(24, 89)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(106, 13)
+        Me.Label6.TabIndex = 58
+        Me.Label6.Text = "Documento Fiscal"
+        '
+        'ed_Documento
+        '
+        Me.ed_Documento.BackColor = System.Drawing.SystemColors.Window
+        Me.ed_Documento.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ed_Documento.Location = New System.Drawing.Point(143, 85)
+        Me.ed_Documento.Name = "ed_Documento"
+        Me.ed_Documento.Size = New System.Drawing.Size(60, 21)
+        Me.ed_Documento.TabIndex = 2
+        Me.ed_Documento.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'lab_Cliente
+        '
+        Me.lab_Cliente.AutoSize = True
+        Me.lab_Cliente.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lab_Cliente.Location = New System.Drawing.Point(214, 48)
+        Me.lab_Cliente.Name = "lab_Cliente"
+        Me.lab_Cliente.Size = New System.Drawing.Size(51, 13)
+        Me.lab_Cliente.TabIndex = 55
+        Me.lab_Cliente.Text = "CLIENTE"
+        '
+        'Label7
+        '
+        Me.Label7.AutoSize = True
+        Me.Label7.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label7.Location = New System.Drawing.Point(84, 48)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(46, 13)
+        Me.Label7.TabIndex = 54
+        Me.Label7.Text = "Cliente"
+        '
+        'ed_Cliente
+        '
+        Me.ed_Cliente.BackColor = System.Drawing.SystemColors.Window
+        Me.ed_Cliente.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ed_Cliente.Location = New System.Drawing.Point(143, 44)
+        Me.ed_Cliente.Name = "ed_Cliente"
+        Me.ed_Cliente.Size = New System.Drawing.Size(60, 21)
+        Me.ed_Cliente.TabIndex = 1
+        Me.ed_Cliente.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label1.Location = New System.Drawing.Point(85, 24)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(45, 13)
+        Me.Label1.TabIndex = 48
+        Me.Label1.Text = "Código"
+        '
+        'GroupBox2
+        '
+        Me.GroupBox2.Controls.Add(Me.Panel9)
+        Me.GroupBox2.Controls.Add(Me.PanelCaixa)
+        Me.GroupBox2.Controls.Add(Me.Panel7)
+        Me.GroupBox2.Controls.Add(Me.Panel6)
+        Me.GroupBox2.Controls.Add(Me.Panel5)
+        Me.GroupBox2.Controls.Add(Me.Panel4)
+        Me.GroupBox2.Controls.Add(Me.Panel3)
+        Me.GroupBox2.Controls.Add(Me.Panel2)
+        Me.GroupBox2.Controls.Add(Me.stb_Usuarios)
+        Me.GroupBox2.Dock = System.Windows.Forms.DockStyle.Top
+        Me.GroupBox2.Location = New System.Drawing.Point(0, 183)
+        Me.GroupBox2.Name = "GroupBox2"
+        Me.GroupBox2.Size = New System.Drawing.Size(979, 275)
+        Me.GroupBox2.TabIndex = 2
+        Me.GroupBox2.TabStop = False
+        Me.GroupBox2.Text = " Lançamento de Parcelas "
+        '
+        'Panel9
+        '
+        Me.Panel9.Controls.Add(Me.txt_OBS)
+        Me.Panel9.Controls.Add(Me.Label24)
+        Me.Panel9.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Panel9.Location = New System.Drawing.Point(3, 221)
+        Me.Panel9.Name = "Panel9"
+        Me.Panel9.Size = New System.Drawing.Size(973, 51)
+        Me.Panel9.TabIndex = 239
+        '
+        'txt_OBS
+        '
+        Me.txt_OBS.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txt_OBS.Location = New System.Drawing.Point(140, 3)
+        Me.txt_OBS.MaxLength = 500
+        Me.txt_OBS.Multiline = True
+        Me.txt_OBS.Name = "txt_OBS"
+        Me.txt_OBS.Size = New System.Drawing.Size(581, 46)
+        Me.txt_OBS.TabIndex = 0
+        Me.txt_OBS.Tag = "tag_obs"
+        '
+        'Label24
+        '
+        Me.Label24.AutoSize = True
+        Me.Label24.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label24.Location = New System.Drawing.Point(57, 3)
+        Me.Label24.Name = "Label24"
+        Me.Label24.Size = New System.Drawing.Size(70, 13)
+        Me.Label24.TabIndex = 226
+        Me.Label24.Tag = "tag_obs"
+        Me.Label24.Text = "Observações"
+        '
+        'PanelCaixa
+        '
+        Me.PanelCaixa.Controls.Add(Me.txtCaixa)
+        Me.PanelCaixa.Controls.Add(Me.LabelCaixa)
+        Me.PanelCaixa.Controls.Add(Me.btnCaixa)
+        Me.PanelCaixa.Controls.Add(Me.lblCaixa)
+        Me.PanelCaixa.Dock = System.Windows.Forms.DockStyle.Top
+        Me.PanelCaixa.Location = New System.Drawing.Point(3, 195)
+        Me.PanelCaixa.Name = "PanelCaixa"
+        Me.PanelCaixa.Size = New System.Drawing.Size(973, 26)
+        Me.PanelCaixa.TabIndex = 238
+        Me.PanelCaixa.Tag = "tagCaixa"
+        '
+        'txtCaixa
+        '
+        Me.txtCaixa.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtCaixa.Location = New System.Drawing.Point(140, 2)
+        Me.txtCaixa.MaxLength = 20
+        Me.txtCaixa.Name = "txtCaixa"
+        Me.txtCaixa.Size = New System.Drawing.Size(60, 21)
+        Me.txtCaixa.TabIndex = 0
+        Me.txtCaixa.Tag = "tagCaixa"
+        Me.txtCaixa.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'LabelCaixa
+        '
+        Me.LabelCaixa.AutoSize = True
+        Me.LabelCaixa.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LabelCaixa.Location = New System.Drawing.Point(93, 4)
+        Me.LabelCaixa.Name = "LabelCaixa"
+        Me.LabelCaixa.Size = New System.Drawing.Size(34, 13)
+        Me.LabelCaixa.TabIndex = 229
+        Me.LabelCaixa.Tag = "tagCaixa"
+        Me.LabelCaixa.Text = "Caixa"
+        '
+        'btnCaixa
+        '
+        Me.btnCaixa.Font = New System.Drawing.Font("Tahoma", 6.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnCaixa.Location = New System.Drawing.Point(201, 1)
+        Me.btnCaixa.Name = "btnCaixa"
+        Me.btnCaixa.Size = New System.Drawing.Size(25, 23)
+        Me.btnCaixa.TabIndex = 230
+        Me.btnCaixa.TabStop = False
+        Me.btnCaixa.Tag = "tagCaixa"
+        Me.btnCaixa.Text = "..."
+        Me.btnCaixa.TextAlign = System.Drawing.ContentAlignment.BottomCenter
+        Me.btnCaixa.UseVisualStyleBackColor = True
+        '
+        'lblCaixa
+        '
+        Me.lblCaixa.AutoSize = True
+        Me.lblCaixa.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblCaixa.Location = New System.Drawing.Point(232, 7)
+        Me.lblCaixa.Name = "lblCaixa"
+        Me.lblCaixa.Size = New System.Drawing.Size(42, 13)
+        Me.lblCaixa.TabIndex = 231
+        Me.lblCaixa.Tag = "tagCaixa"
+        Me.lblCaixa.Text = "CAIXA"
+        '
+        'Panel7
+        '
+        Me.Panel7.Controls.Add(Me.txt_NumeroBordero)
+        Me.Panel7.Controls.Add(Me.Label12)
+        Me.Panel7.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Panel7.Location = New System.Drawing.Point(3, 169)
+        Me.Panel7.Name = "Panel7"
+        Me.Panel7.Size = New System.Drawing.Size(973, 26)
+        Me.Panel7.TabIndex = 237
+        '
+        'txt_NumeroBordero
+        '
+        Me.txt_NumeroBordero.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txt_NumeroBordero.Location = New System.Drawing.Point(140, 3)
+        Me.txt_NumeroBordero.MaxLength = 20
+        Me.txt_NumeroBordero.Name = "txt_NumeroBordero"
+        Me.txt_NumeroBordero.Size = New System.Drawing.Size(151, 21)
+        Me.txt_NumeroBordero.TabIndex = 0
+        Me.txt_NumeroBordero.Tag = "tag_NumeroBordero"
+        '
+        'Label12
+        '
+        Me.Label12.AutoSize = True
+        Me.Label12.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label12.Location = New System.Drawing.Point(27, 5)
+        Me.Label12.Name = "Label12"
+        Me.Label12.Size = New System.Drawing.Size(100, 13)
+        Me.Label12.TabIndex = 227
+        Me.Label12.Text = "Número do Borderô"
+        '
+        'Panel6
+        '
+        Me.Panel6.Controls.Add(Me.txt_DtVencimento)
+        Me.Panel6.Controls.Add(Me.Label10)
+        Me.Panel6.Controls.Add(Me.dtp_Vencimento)
+        Me.Panel6.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Panel6.Location = New System.Drawing.Point(3, 143)
+        Me.Panel6.Name = "Panel6"
+        Me.Panel6.Size = New System.Drawing.Size(973, 26)
+        Me.Panel6.TabIndex = 236
+        '
+        'txt_DtVencimento
+        '
+        Me.txt_DtVencimento.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txt_DtVencimento.Location = New System.Drawing.Point(140, 3)
+        Me.txt_DtVencimento.Name = "txt_DtVencimento"
+        Me.txt_DtVencimento.Size = New System.Drawing.Size(86, 21)
+        Me.txt_DtVencimento.TabIndex = 0
+        Me.txt_DtVencimento.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'Label10
+        '
+        Me.Label10.AutoSize = True
+        Me.Label10.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label10.Location = New System.Drawing.Point(23, 7)
+        Me.Label10.Name = "Label10"
+        Me.Label10.Size = New System.Drawing.Size(104, 13)
+        Me.Label10.TabIndex = 82
+        Me.Label10.Text = "Data Vencimento"
+        '
+        'dtp_Vencimento
+        '
+        Me.dtp_Vencimento.Location = New System.Drawing.Point(232, 3)
+        Me.dtp_Vencimento.Name = "dtp_Vencimento"
+        Me.dtp_Vencimento.Size = New System.Drawing.Size(224, 21)
+        Me.dtp_Vencimento.TabIndex = 9
+        '
+        'Panel5
+        '
+        Me.Panel5.Controls.Add(Me.txt_VlParcela)
+        Me.Panel5.Controls.Add(Me.Label4)
+        Me.Panel5.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Panel5.Location = New System.Drawing.Point(3, 117)
+        Me.Panel5.Name = "Panel5"
+        Me.Panel5.Size = New System.Drawing.Size(973, 26)
+        Me.Panel5.TabIndex = 235
+        '
+        'txt_VlParcela
+        '
+        Me.txt_VlParcela.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txt_VlParcela.Location = New System.Drawing.Point(140, 3)
+        Me.txt_VlParcela.Name = "txt_VlParcela"
+        Me.txt_VlParcela.Size = New System.Drawing.Size(86, 21)
+        Me.txt_VlParcela.TabIndex = 0
+        Me.txt_VlParcela.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        '
+        'Label4
+        '
+        Me.Label4.AutoSize = True
+        Me.Label4.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label4.Location = New System.Drawing.Point(46, 7)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(81, 13)
+        Me.Label4.TabIndex = 56
+        Me.Label4.Text = "Valor Parcela"
+        '
+        'Panel4
+        '
+        Me.Panel4.Controls.Add(Me.txt_VlParcela_Moeda)
+        Me.Panel4.Controls.Add(Me.lab_VlParcela_Moeda)
+        Me.Panel4.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Panel4.Location = New System.Drawing.Point(3, 91)
+        Me.Panel4.Name = "Panel4"
+        Me.Panel4.Size = New System.Drawing.Size(973, 26)
+        Me.Panel4.TabIndex = 234
+        '
+        'txt_VlParcela_Moeda
+        '
+        Me.txt_VlParcela_Moeda.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txt_VlParcela_Moeda.Location = New System.Drawing.Point(140, 3)
+        Me.txt_VlParcela_Moeda.Name = "txt_VlParcela_Moeda"
+        Me.txt_VlParcela_Moeda.Size = New System.Drawing.Size(86, 21)
+        Me.txt_VlParcela_Moeda.TabIndex = 0
+        Me.txt_VlParcela_Moeda.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        '
+        'lab_VlParcela_Moeda
+        '
+        Me.lab_VlParcela_Moeda.AutoSize = True
+        Me.lab_VlParcela_Moeda.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lab_VlParcela_Moeda.Location = New System.Drawing.Point(23, 7)
+        Me.lab_VlParcela_Moeda.Name = "lab_VlParcela_Moeda"
+        Me.lab_VlParcela_Moeda.Size = New System.Drawing.Size(104, 13)
+        Me.lab_VlParcela_Moeda.TabIndex = 224
+        Me.lab_VlParcela_Moeda.Text = "Valor Parcela Moeda"
+        '
+        'Panel3
+        '
+        Me.Panel3.Controls.Add(Me.txt_Carteira)
+        Me.Panel3.Controls.Add(Me.Label8)
+        Me.Panel3.Controls.Add(Me.btn_Carteira)
+        Me.Panel3.Controls.Add(Me.lbl_Carteira)
+        Me.Panel3.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Panel3.Location = New System.Drawing.Point(3, 65)
+        Me.Panel3.Name = "Panel3"
+        Me.Panel3.Size = New System.Drawing.Size(973, 26)
+        Me.Panel3.TabIndex = 233
+        '
+        'txt_Carteira
+        '
+        Me.txt_Carteira.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txt_Carteira.Location = New System.Drawing.Point(140, 3)
+        Me.txt_Carteira.Name = "txt_Carteira"
+        Me.txt_Carteira.Size = New System.Drawing.Size(60, 21)
+        Me.txt_Carteira.TabIndex = 0
+        Me.txt_Carteira.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'Label8
+        '
+        Me.Label8.AutoSize = True
+        Me.Label8.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label8.Location = New System.Drawing.Point(81, 7)
+        Me.Label8.Name = "Label8"
+        Me.Label8.Size = New System.Drawing.Size(46, 13)
+        Me.Label8.TabIndex = 221
+        Me.Label8.Text = "Carteira"
+        '
+        'btn_Carteira
+        '
+        Me.btn_Carteira.Font = New System.Drawing.Font("Tahoma", 6.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btn_Carteira.Location = New System.Drawing.Point(200, 2)
+        Me.btn_Carteira.Name = "btn_Carteira"
+        Me.btn_Carteira.Size = New System.Drawing.Size(25, 23)
+        Me.btn_Carteira.TabIndex = 3
+        Me.btn_Carteira.TabStop = False
+        Me.btn_Carteira.Text = "..."
+        Me.btn_Carteira.TextAlign = System.Drawing.ContentAlignment.BottomCenter
+        Me.btn_Carteira.UseVisualStyleBackColor = True
+        '
+        'lbl_Carteira
+        '
+        Me.lbl_Carteira.AutoSize = True
+        Me.lbl_Carteira.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl_Carteira.Location = New System.Drawing.Point(227, 7)
+        Me.lbl_Carteira.Name = "lbl_Carteira"
+        Me.lbl_Carteira.Size = New System.Drawing.Size(64, 13)
+        Me.lbl_Carteira.TabIndex = 3
+        Me.lbl_Carteira.Text = "CARTEIRA"
+        '
+        'Panel2
+        '
+        Me.Panel2.Controls.Add(Me.ed_NrParcela)
+        Me.Panel2.Controls.Add(Me.Label3)
+        Me.Panel2.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Panel2.Location = New System.Drawing.Point(3, 39)
+        Me.Panel2.Name = "Panel2"
+        Me.Panel2.Size = New System.Drawing.Size(973, 26)
+        Me.Panel2.TabIndex = 232
+        '
+        'ed_NrParcela
+        '
+        Me.ed_NrParcela.BackColor = System.Drawing.SystemColors.Window
+        Me.ed_NrParcela.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ed_NrParcela.Location = New System.Drawing.Point(140, 3)
+        Me.ed_NrParcela.Name = "ed_NrParcela"
+        Me.ed_NrParcela.Size = New System.Drawing.Size(60, 21)
+        Me.ed_NrParcela.TabIndex = 0
+        Me.ed_NrParcela.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'Label3
+        '
+        Me.Label3.AutoSize = True
+        Me.Label3.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label3.Location = New System.Drawing.Point(60, 7)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(67, 13)
+        Me.Label3.TabIndex = 29
+        Me.Label3.Text = "Nr. Parcela"
+        '
+        'stb_Usuarios
+        '
+        Me.stb_Usuarios.Dock = System.Windows.Forms.DockStyle.Top
+        Me.stb_Usuarios.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ed_DtCadastro, Me.lbl_DtCadastro, Me.ed_Usuario_Cadastro, Me.lbl_Usuario, Me.ed_DtAtualizacao, Me.lbl_DtAtualizacao, Me.ed_Usuario_Atualizou, Me.lbl_UsuarioAt})
+        Me.stb_Usuarios.Location = New System.Drawing.Point(3, 17)
+        Me.stb_Usuarios.Name = "stb_Usuarios"
+        Me.stb_Usuarios.Size = New System.Drawing.Size(973, 22)
+        Me.stb_Usuarios.TabIndex = 0
+        Me.stb_Usuarios.Text = "StatusStrip1"
+        '
+        'ed_DtCadastro
+        '
+        Me.ed_DtCadastro.Name = "ed_DtCadastro"
+        Me.ed_DtCadastro.Size = New System.Drawing.Size(93, 17)
+        Me.ed_DtCadastro.Text = "Cadastrado em: "
+        '
+        'lbl_DtCadastro
+        '
+        Me.lbl_DtCadastro.BorderSides = System.Windows.Forms.ToolStripStatusLabelBorderSides.Right
+        Me.lbl_DtCadastro.BorderStyle = System.Windows.Forms.Border3DStyle.Adjust
+        Me.lbl_DtCadastro.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl_DtCadastro.Name = "lbl_DtCadastro"
+        Me.lbl_DtCadastro.Size = New System.Drawing.Size(130, 17)
+        Me.lbl_DtCadastro.Text = "99/99/9999 00:00:00"
+        Me.lbl_DtCadastro.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'ed_Usuario_Cadastro
+        '
+        Me.ed_Usuario_Cadastro.Name = "ed_Usuario_Cadastro"
+        Me.ed_Usuario_Cadastro.Size = New System.Drawing.Size(31, 17)
+        Me.ed_Usuario_Cadastro.Text = " por "
+        '
+        'lbl_Usuario
+        '
+        Me.lbl_Usuario.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl_Usuario.Name = "lbl_Usuario"
+        Me.lbl_Usuario.Size = New System.Drawing.Size(111, 17)
+        Me.lbl_Usuario.Text = "Usuário Cadastrou"
+        '
+        'ed_DtAtualizacao
+        '
+        Me.ed_DtAtualizacao.Name = "ed_DtAtualizacao"
+        Me.ed_DtAtualizacao.Size = New System.Drawing.Size(92, 17)
+        Me.ed_DtAtualizacao.Text = " Atualizado em: "
+        '
+        'lbl_DtAtualizacao
+        '
+        Me.lbl_DtAtualizacao.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl_DtAtualizacao.Name = "lbl_DtAtualizacao"
+        Me.lbl_DtAtualizacao.Size = New System.Drawing.Size(140, 17)
+        Me.lbl_DtAtualizacao.Text = "99/99/9999 00:00:0000"
+        '
+        'ed_Usuario_Atualizou
+        '
+        Me.ed_Usuario_Atualizou.Name = "ed_Usuario_Atualizou"
+        Me.ed_Usuario_Atualizou.Size = New System.Drawing.Size(31, 17)
+        Me.ed_Usuario_Atualizou.Text = " por "
+        '
+        'lbl_UsuarioAt
+        '
+        Me.lbl_UsuarioAt.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl_UsuarioAt.Name = "lbl_UsuarioAt"
+        Me.lbl_UsuarioAt.Size = New System.Drawing.Size(106, 17)
+        Me.lbl_UsuarioAt.Text = "Usuário Atualizou"
+        '
+        'Panel1
+        '
+        Me.Panel1.Controls.Add(Me.ed_VlTotal)
+        Me.Panel1.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Panel1.Location = New System.Drawing.Point(0, 598)
+        Me.Panel1.Name = "Panel1"
+        Me.Panel1.Size = New System.Drawing.Size(979, 40)
+        Me.Panel1.TabIndex = 7
+        '
+        'ed_VlTotal
+        '
+        Me.ed_VlTotal.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.ed_VlTotal.BackColor = System.Drawing.SystemColors.Window
+        Me.ed_VlTotal.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ed_VlTotal.Location = New System.Drawing.Point(844, 9)
+        Me.ed_VlTotal.Name = "ed_VlTotal"
+        Me.ed_VlTotal.Size = New System.Drawing.Size(132, 21)
+        Me.ed_VlTotal.TabIndex = 4
+        Me.ed_VlTotal.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        '
+        'dgv_Detalhamento
+        '
+        Me.dgv_Detalhamento.AllowUserToAddRows = False
+        Me.dgv_Detalhamento.AllowUserToDeleteRows = False
+        Me.dgv_Detalhamento.BackgroundColor = System.Drawing.Color.White
+        Me.dgv_Detalhamento.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
+        Me.dgv_Detalhamento.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.NR_PARCELA, Me.DT_VENCIMENTO, Me.VL_PARCELA, Me.X_GEROU_REMESSA, Me.DS_LOGIN_REMESSA, Me.DT_GERACAO_REMESSA, Me.DS_CONVENIO, Me.X_BOLETO_AGRUPADO})
+        Me.dgv_Detalhamento.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.dgv_Detalhamento.EditMode = System.Windows.Forms.DataGridViewEditMode.EditProgrammatically
+        Me.dgv_Detalhamento.Location = New System.Drawing.Point(0, 458)
+        Me.dgv_Detalhamento.MultiSelect = False
+        Me.dgv_Detalhamento.Name = "dgv_Detalhamento"
+        DataGridViewCellStyle1.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.dgv_Detalhamento.RowsDefaultCellStyle = DataGridViewCellStyle1
+        Me.dgv_Detalhamento.RowTemplate.Height = 16
+        Me.dgv_Detalhamento.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
+        Me.dgv_Detalhamento.Size = New System.Drawing.Size(979, 140)
+        Me.dgv_Detalhamento.TabIndex = 0
+        '
+        'NR_PARCELA
+        '
+        Me.NR_PARCELA.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.None
+        Me.NR_PARCELA.DataPropertyName = "NR_PARCELA"
+        DataGridViewCellStyle2.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter
+        Me.NR_PARCELA.DefaultCellStyle = DataGridViewCellStyle2
+        Me.NR_PARCELA.FillWeight = 10.15228!
+        Me.NR_PARCELA.HeaderText = "Parcela"
+        Me.NR_PARCELA.Name = "NR_PARCELA"
+        Me.NR_PARCELA.Width = 50
+        '
+        'DT_VENCIMENTO
+        '
+        Me.DT_VENCIMENTO.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.None
+        Me.DT_VENCIMENTO.DataPropertyName = "DT_VENCIMENTO"
+        DataGridViewCellStyle3.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter
+        Me.DT_VENCIMENTO.DefaultCellStyle = DataGridViewCellStyle3
+        Me.DT_VENCIMENTO.FillWeight = 163.9344!
+        Me.DT_VENCIMENTO.HeaderText = "Vencimento"
+        Me.DT_VENCIMENTO.Name = "DT_VENCIMENTO"
+        Me.DT_VENCIMENTO.Width = 80
+        '
+        'VL_PARCELA
+        '
+        Me.VL_PARCELA.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.None
+        Me.VL_PARCELA.DataPropertyName = "VL_PARCELA"
+        DataGridViewCellStyle4.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleRight
+        DataGridViewCellStyle4.Format = "N2"
+        DataGridViewCellStyle4.NullValue = Nothing
+        Me.VL_PARCELA.DefaultCellStyle = DataGridViewCellStyle4
+        Me.VL_PARCELA.FillWeight = 36.06557!
+        Me.VL_PARCELA.HeaderText = "Valor Parcela"
+        Me.VL_PARCELA.Name = "VL_PARCELA"
+        '
+        'X_GEROU_REMESSA
+        '
+        Me.X_GEROU_REMESSA.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.None
+        Me.X_GEROU_REMESSA.DataPropertyName = "X_GEROU_REMESSA"
+        Me.X_GEROU_REMESSA.HeaderText = "Gerada Remessa"
+        Me.X_GEROU_REMESSA.Name = "X_GEROU_REMESSA"
+        Me.X_GEROU_REMESSA.Width = 120
+        '
+        'DS_LOGIN_REMESSA
+        '
+        Me.DS_LOGIN_REMESSA.DataPropertyName = "DS_LOGIN_REMESSA"
+        Me.DS_LOGIN_REMESSA.HeaderText = "Usuário Gerou Remessa"
+        Me.DS_LOGIN_REMESSA.Name = "DS_LOGIN_REMESSA"
+        Me.DS_LOGIN_REMESSA.Width = 150
+        '
+        'DT_GERACAO_REMESSA
+        '
+        Me.DT_GERACAO_REMESSA.DataPropertyName = "DT_GERACAO_REMESSA"
+        Me.DT_GERACAO_REMESSA.HeaderText = "Data Geração Remessa"
+        Me.DT_GERACAO_REMESSA.Name = "DT_GERACAO_REMESSA"
+        Me.DT_GERACAO_REMESSA.Width = 150
+        '
+        'DS_CONVENIO
+        '
+        Me.DS_CONVENIO.DataPropertyName = "DS_CONVENIO"
+        Me.DS_CONVENIO.HeaderText = "Convênio"
+        Me.DS_CONVENIO.Name = "DS_CONVENIO"
+        Me.DS_CONVENIO.Width = 172
+        '
+        'X_BOLETO_AGRUPADO
+        '
+        Me.X_BOLETO_AGRUPADO.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.None
+        Me.X_BOLETO_AGRUPADO.DataPropertyName = "X_BOLETO_AGRUPADO"
+        Me.X_BOLETO_AGRUPADO.HeaderText = "Fat. Agrupada"
+        Me.X_BOLETO_AGRUPADO.Name = "X_BOLETO_AGRUPADO"
+        '
+        'frm_Financeiro_Titulos_AReceber_Parcelas
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(979, 660)
+        Me.Controls.Add(Me.dgv_Detalhamento)
+        Me.Controls.Add(Me.Panel1)
+        Me.Controls.Add(Me.GroupBox2)
+        Me.Controls.Add(Me.GroupBox1)
+        Me.Controls.Add(Me.Nav_Bar)
+        Me.Controls.Add(Me.StatusStrip1)
+        Me.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.KeyPreview = True
+        Me.Name = "frm_Financeiro_Titulos_AReceber_Parcelas"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Tag = "2"
+        Me.Text = "Lançamento Financeiro de  Títulos a Receber"
+        Me.StatusStrip1.ResumeLayout(False)
+        Me.StatusStrip1.PerformLayout()
+        CType(Me.Nav_Bar, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.Nav_Bar.ResumeLayout(False)
+        Me.Nav_Bar.PerformLayout()
+        Me.GroupBox1.ResumeLayout(False)
+        Me.GroupBox1.PerformLayout()
+        Me.GroupBox2.ResumeLayout(False)
+        Me.GroupBox2.PerformLayout()
+        Me.Panel9.ResumeLayout(False)
+        Me.Panel9.PerformLayout()
+        Me.PanelCaixa.ResumeLayout(False)
+        Me.PanelCaixa.PerformLayout()
+        Me.Panel7.ResumeLayout(False)
+        Me.Panel7.PerformLayout()
+        Me.Panel6.ResumeLayout(False)
+        Me.Panel6.PerformLayout()
+        Me.Panel5.ResumeLayout(False)
+        Me.Panel5.PerformLayout()
+        Me.Panel4.ResumeLayout(False)
+        Me.Panel4.PerformLayout()
+        Me.Panel3.ResumeLayout(False)
+        Me.Panel3.PerformLayout()
+        Me.Panel2.ResumeLayout(False)
+        Me.Panel2.PerformLayout()
+        Me.stb_Usuarios.ResumeLayout(False)
+        Me.stb_Usuarios.PerformLayout()
+        Me.Panel1.ResumeLayout(False)
+        Me.Panel1.PerformLayout()
+        CType(Me.dgv_Detalhamento, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+
+End Class

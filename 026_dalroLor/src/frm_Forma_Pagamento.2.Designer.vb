@@ -1,0 +1,51 @@
+Partial Class frm_Forma_Pagamento
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label1 As Label
+    Friend WithEvents txt_FrPagto As TextBox
+    Friend WithEvents Label2 As Label
+    Friend WithEvents lbl_Cod As Label
+    Friend WithEvents Label10 As Label
+    Friend WithEvents cmb_VerificarCredito As ComboBox
+    Friend WithEvents bar_Menu As ToolStrip
+    Friend WithEvents btn_Novo As ToolStripButton
+    Friend WithEvents btn_Editar As ToolStripButton
+    Friend WithEvents btn_Excluir As ToolStripButton
+    Friend WithEvents separador1 As ToolStripSeparator
+    Friend WithEvents btn_Pesquisar As ToolStripButton
+    Friend WithEvents btn_Imprimir As ToolStripButton
+    Friend WithEvents separador2 As ToolStripSeparator
+    Friend WithEvents btn_Salvar As ToolStripButton
+    Friend WithEvents btn_Cancelar As ToolStripButton
+    Friend WithEvents separador3 As ToolStripSeparator
+    Friend WithEvents btn_Ajuda As ToolStripButton
+    Friend WithEvents btn_Informacao As ToolStripButton
+    Friend WithEvents separador4 As ToolStripSeparator
+    Friend WithEvents btn_Sair As ToolStripButton
+    Friend WithEvents Label6 As Label
+    Friend WithEvents txt_NrDias_Limite As TextBox
+    Friend WithEvents Label3 As Label
+    Friend WithEvents txt_NrDias As TextBox
+    Friend WithEvents GroupBox1 As GroupBox
+    Friend WithEvents Label11 As Label
+    Friend WithEvents cmb_X_PDV_CONSULTA_CHEQUE As ComboBox
+    Friend WithEvents Label12 As Label
+    Friend WithEvents cmb_Tipo_Pagto As ComboBox
+    Friend WithEvents Label13 As Label
+    Friend WithEvents cmb_VerificaParcelas As ComboBox
+    Friend WithEvents gb_PDV As GroupBox
+    Friend WithEvents Label14 As Label
+    Friend WithEvents txt_PrMaximoDesconto As TextBox
+    Friend WithEvents Label40 As Label
+    Friend WithEvents txt_VlMaximoDesconto As TextBox
+    Friend WithEvents cmb_TEF As ComboBox
+    Friend WithEvents Label15 As Label
+    Friend WithEvents cmb_Carne As ComboBox
+    Friend WithEvents Label16 As Label
+    Friend WithEvents Label17 As Label
+    Friend WithEvents txt_NomeCupom_Fiscal As TextBox
+    Friend WithEvents Label18 As Label
+    Friend WithEvents txt_VlAdicional As TextBox
+    Friend WithEvents Label19 As Label
+    Friend WithEvents cmb_Cheque As ComboBox
+End Class

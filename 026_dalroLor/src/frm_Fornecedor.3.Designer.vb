@@ -1,0 +1,49 @@
+Partial Class frm_Fornecedor
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txt_Grupo As TextBox
+    Friend WithEvents ToolStripMenuItem1 As ToolStripSeparator
+    Friend WithEvents btn_ClassificarEntidade As ToolStripMenuItem
+    Friend WithEvents btn_Historico_Alteracoes As ToolStripButton
+    Friend WithEvents btn_Adiantamentos As ToolStripButton
+    Friend WithEvents txt_IEProdutor_Rural As TextBox
+    Friend WithEvents lab_IEProdutor_Rural As Label
+    Friend WithEvents cmb_Produtor As ComboBox
+    Friend WithEvents Label57 As Label
+    Friend WithEvents txt_DDD_Celular As TextBox
+    Friend WithEvents Label5 As Label
+    Friend WithEvents txt_DDD_Fax As TextBox
+    Friend WithEvents Label8 As Label
+    Friend WithEvents lbl_Tipo As Label
+    Friend WithEvents btn_Tipo As Button
+    Friend WithEvents Label58 As Label
+    Friend WithEvents txt_Tipo As TextBox
+    Friend WithEvents lab_ContaCtb_Depesas As Label
+    Friend WithEvents btn_ContaCtb_Depesas As Button
+    Friend WithEvents lbl_ContaCtb_Depesas As Label
+    Friend WithEvents Label19 As Label
+    Friend WithEvents cmb_Fornecedor_Despesas As ComboBox
+    Friend WithEvents Label124 As Label
+    Friend WithEvents cmb_Ativo As ComboBox
+    Friend WithEvents lbl_Classificacao As Label
+    Friend WithEvents btn_Classificacao As Button
+    Friend WithEvents Label59 As Label
+    Friend WithEvents txt_Classificacao As TextBox
+    Friend WithEvents txt_Comentarios As TextBox
+    Friend WithEvents Label62 As Label
+    Friend WithEvents Label37 As Label
+    Friend WithEvents txt_OBS As TextBox
+    Friend WithEvents txt_NrSequencial As TextBox
+    Friend WithEvents Label125 As Label
+    Friend WithEvents txt_NrMelhor_Dia As TextBox
+    Friend WithEvents Label54 As Label
+    Friend WithEvents btn_Imprimir As ToolStripDropDownButton
+    Friend WithEvents btn_Imprimir_Cadastro_Fornecedor As ToolStripMenuItem
+    Friend WithEvents btn_Imprimir_Ficha_Cadastral As ToolStripMenuItem
+    Friend WithEvents btn_Contas_Bancarias_DDA As ToolStripMenuItem
+    Friend WithEvents pnl_Cabecalho As Panel
+    Friend WithEvents stb_Usuarios As StatusStrip
+    Friend WithEvents ed_DtCadastro As ToolStripStatusLabel
+    Friend WithEvents lbl_DtCadastro As ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Cadastro As ToolStripStatusLabel
+End Class

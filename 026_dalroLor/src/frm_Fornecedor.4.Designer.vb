@@ -1,0 +1,49 @@
+Partial Class frm_Fornecedor
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txt_PrCota_Capital_Funrural As System.Windows.Forms.TextBox
+    Friend WithEvents pnl_Filial As System.Windows.Forms.Panel
+    Friend WithEvents txt_Filiais As System.Windows.Forms.TextBox
+    Friend WithEvents Label148 As System.Windows.Forms.Label
+    Friend WithEvents Label149 As System.Windows.Forms.Label
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Cota_Capital_Integralizacao As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmbBloquearNFVenda As ComboBox
+    Friend WithEvents Label159 As Label
+    Friend WithEvents btnReceitaBigData As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnlTipoLogradouro As Panel
+    Friend WithEvents txtTipoLogradouro As TextBox
+    Friend WithEvents lblTipoLogradouro As Label
+    Friend WithEvents btnTipoLogradouro As Button
+    Friend WithEvents lbTipoLogradouro As Label
+    Friend WithEvents cmbTipoDescontoFunrural As ComboBox
+    Friend WithEvents Label167 As Label
+    Friend WithEvents txtPercentualRATFunrural As TextBox
+    Friend WithEvents Label45 As Label
+    Friend WithEvents btnBuscarCep As Button
+    Friend WithEvents gcConfigucaoContaContabil As GroupBox
+    Friend WithEvents txtContabilHistoricoDesconto As TextBox
+    Friend WithEvents Label60 As Label
+    Friend WithEvents lblContabilHistoricoDesconto As Label
+    Friend WithEvents btnContabilHistoricoDesconto As Button
+    Friend WithEvents txtContaContabilDesconto As TextBox
+    Friend WithEvents Label64 As Label
+    Friend WithEvents lblContaContabilDesconto As Label
+    Friend WithEvents btnContaContabilDesconto As Button
+    Friend WithEvents txtContabilHistoricoMulta As TextBox
+    Friend WithEvents Label53 As Label
+    Friend WithEvents lblContabilHistoricoMulta As Label
+    Friend WithEvents btnContabilHistoricoMulta As Button
+    Friend WithEvents txtContaContabilMulta As TextBox
+    Friend WithEvents Label51 As Label
+    Friend WithEvents lblContaContabilMulta As Label
+    Friend WithEvents btnContaContabilMulta As Button
+    Friend WithEvents txtContabilHistoricoJuros As TextBox
+    Friend WithEvents Label49 As Label
+    Friend WithEvents lblContabilHistoricoJuros As Label
+    Friend WithEvents btnContabilHistoricoJuros As Button
+    Friend WithEvents txtContaContabilJuros As TextBox
+    Friend WithEvents Label47 As Label
+    Friend WithEvents lblContaContabilJuros As Label
+    Friend WithEvents btnContaContabilJuros As Button
+End Class

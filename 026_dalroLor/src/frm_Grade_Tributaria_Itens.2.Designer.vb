@@ -1,0 +1,51 @@
+Partial Class frm_Grade_Tributaria_Itens
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents lbl_Grade As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents txt_VlPauta As System.Windows.Forms.TextBox
+    Friend WithEvents ed_Grade As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_ID As System.Windows.Forms.Label
+    Friend WithEvents stb_Usuarios As System.Windows.Forms.StatusStrip
+    Friend WithEvents ed_DtCadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_DtCadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Cadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_Usuario As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_DtAtualizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_DtAtualizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Atualizou As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_UsuarioAt As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
+    Friend WithEvents st_Status As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_UF As Label
+    Friend WithEvents btn_UF As Button
+    Friend WithEvents Label12 As Label
+    Friend WithEvents txt_UF As TextBox
+    Friend WithEvents gb_Margem_Lucro As GroupBox
+    Friend WithEvents txt_NrMargem_Lucro As TextBox
+    Friend WithEvents Label2 As Label
+    Friend WithEvents txt_PrICMS_Lucro As TextBox
+    Friend WithEvents Label3 As Label
+    Friend WithEvents Label36 As Label
+    Friend WithEvents txt_PrRed_ICMS As TextBox
+    Friend WithEvents Label23 As Label
+    Friend WithEvents txt_PrMargem_ST As TextBox
+    Friend WithEvents Label5 As Label
+    Friend WithEvents btn_CME_Entradas_FUF As Button
+    Friend WithEvents txt_CME_Entradas_FUF As TextBox
+    Friend WithEvents lbl_CME_Entradas_FUF As Label
+    Friend WithEvents Label6 As Label
+    Friend WithEvents btn_CME_Saidas_FUF As Button
+    Friend WithEvents txt_CME_Saidas_FUF As TextBox
+    Friend WithEvents lbl_CME_Saidas_FUF As Label
+    Friend WithEvents txt_Aliquota_ICMS As TextBox
+    Friend WithEvents lab_Aliquota_ICMS As Label
+    Friend WithEvents txt_Aliquota_ICMSST As TextBox
+    Friend WithEvents Label8 As Label
+    Friend WithEvents lbl_Classificacao As Label
+    Friend WithEvents btn_Classificacao As Button
+    Friend WithEvents Label59 As Label
+End Class

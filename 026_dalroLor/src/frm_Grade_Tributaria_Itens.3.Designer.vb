@@ -1,0 +1,51 @@
+Partial Class frm_Grade_Tributaria_Itens
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txt_Classificacao As TextBox
+    Friend WithEvents ed_Filial As TextBox
+    Friend WithEvents Label9 As Label
+    Friend WithEvents btn_Filial As Button
+    Friend WithEvents lbl_Filial As Label
+    Friend WithEvents Label10 As Label
+    Friend WithEvents txt_PrRed_ICMSST As TextBox
+    Friend WithEvents Label11 As Label
+    Friend WithEvents btn_CME_Simples_Remessa As Button
+    Friend WithEvents txt_CME_Simples_Remessa As TextBox
+    Friend WithEvents lbl_CME_Simples_Remessa As Label
+    Friend WithEvents Label13 As Label
+    Friend WithEvents txt_OBS As TextBox
+    Friend WithEvents Label7 As Label
+    Friend WithEvents Label124 As Label
+    Friend WithEvents cmb_GNRE As ComboBox
+    Friend WithEvents txt_TipoDoc As TextBox
+    Friend WithEvents lab_TipoDoc As Label
+    Friend WithEvents btn_TipoDoc As Button
+    Friend WithEvents lbl_TipoDoc As Label
+    Friend WithEvents Label14 As Label
+    Friend WithEvents txt_PrMargem_ST_Ajustavel As TextBox
+    Friend WithEvents Nav_Bar As BindingNavigator
+    Friend WithEvents BindingNavigatorCountItem As ToolStripLabel
+    Friend WithEvents btn_Novo As ToolStripButton
+    Friend WithEvents btn_Editar As ToolStripButton
+    Friend WithEvents btn_Excluir As ToolStripButton
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents btn_Imprimir As ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
+    Friend WithEvents btn_Salvar As ToolStripButton
+    Friend WithEvents btn_Cancelar As ToolStripButton
+    Friend WithEvents ToolStripSeparator4 As ToolStripSeparator
+    Friend WithEvents btn_Ajuda As ToolStripButton
+    Friend WithEvents btn_Informacao As ToolStripButton
+    Friend WithEvents ToolStripSeparator5 As ToolStripSeparator
+    Friend WithEvents btn_Sair As ToolStripButton
+    Friend WithEvents BindingNavigatorMoveFirstItem As ToolStripButton
+    Friend WithEvents BindingNavigatorMovePreviousItem As ToolStripButton
+    Friend WithEvents BindingNavigatorSeparator As ToolStripSeparator
+    Friend WithEvents BindingNavigatorPositionItem As ToolStripTextBox
+    Friend WithEvents BindingNavigatorSeparator1 As ToolStripSeparator
+    Friend WithEvents BindingNavigatorMoveNextItem As ToolStripButton
+    Friend WithEvents BindingNavigatorMoveLastItem As ToolStripButton
+    Friend WithEvents BindingNavigatorSeparator2 As ToolStripSeparator
+    Friend WithEvents btn_Historico_Alteracoes As ToolStripButton
+    Friend WithEvents btn_Pesquisar As ToolStripButton
+End Class

@@ -1,0 +1,62 @@
+Partial Class frm_Historico_Clientes
+    Inherits System.Windows.Forms.Form
+
+
+    Friend WithEvents CD_SERVICO_ORCAMENTO_SERVICOS As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_SERVICO_ORCAMENTO_SERVICOS As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_UNITARIO_ORCAMENTO_SERVICOS As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_TOTAL_ORCAMENTO_SERVICOS As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_EMPRESA_REQUISICAO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_FILIAL_REQUISICAO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_REQUISICAO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DT_EMISSAO_REQUISICAO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_ENTIDADE_REQUISICAO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_TOTAL_REQUISICAO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_ORDEM_OS_SERVICOS As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_SERVICO_OS_SERVICOS As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_SERVICO_OS_SERVICOS As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_TECNICO_OS_SERVICOS As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_TECNICO_OS_SERVICOS As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_LISTA_SERVICO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_EQUIPMAMENTO_OS_SERVICOS As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_EQUIPMAMENTO_OS_SERVICOS As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_UNITARIO_OS_SERVICOS As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_TOTAL_OS_SERVICOS As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DT_EMISSAO_LANCAMENTO_SERVICOS As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_SERVICO_LANCAMENTO_SERVICOS As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_SERVICO_LANCAMENTO_SERVICOS As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_UNITARIO_LANCAMENTO_SERVICOS As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_TOTAL_LANCAMENTO_SERVICOS As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_EMPRESA_TRANSFERENCIA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_FILIAL_TRANSFERENCIA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_ORIGEM_TRANSFERENCIA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_TRANSFERENCIA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_DOCUMENTO_TRANSFERENCIA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_CHEQUE_TRANSFERENCIA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DT_TRANSFERENCIA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_CONTA_CORRENTE_SAIDA_TRANSFERENCIA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_CONTA_CORRENTE_ENTRADA_TRANSFERENCIA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_TRANSFERENCIA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents dgv_Faturamento As System.Windows.Forms.DataGridView
+    Friend WithEvents tab_Faturamento_Principal As System.Windows.Forms.TabControl
+    Friend WithEvents tab_Faturamento_Principal_Produtos As System.Windows.Forms.TabPage
+    Friend WithEvents dgv_Faturamento_Principal_Itens As System.Windows.Forms.DataGridView
+    Friend WithEvents tab_Faturamento_Principal_Servicos As System.Windows.Forms.TabPage
+    Friend WithEvents tab_Faturamento_Principal_Parcelas As System.Windows.Forms.TabPage
+    Friend WithEvents dgv_Faturamento_Principal_Servico As DataGridView
+    Friend WithEvents CD_LANCAMENTO_FATURAMENTO_SERVICO As DataGridViewTextBoxColumn
+    Friend WithEvents CD_SERVICO_FATURAMENTO_SERVICO As DataGridViewTextBoxColumn
+    Friend WithEvents DS_SERVICO_FATURAMENTO_SERVICO As DataGridViewTextBoxColumn
+    Friend WithEvents DS_UNIDADE_FATURAMENTO_SERVICO As DataGridViewTextBoxColumn
+    Friend WithEvents NR_QUANTIDADE_FATURAMENTO_SERVICO As DataGridViewTextBoxColumn
+    Friend WithEvents VL_UNITARIO_FATURAMENTO_SERVICO As DataGridViewTextBoxColumn
+    Friend WithEvents VL_TOTAL_FATURAMENTO_SERVICO As DataGridViewTextBoxColumn
+    Friend WithEvents dgv_Faturamento_Principal_Parcela As DataGridView
+    Friend WithEvents CD_LANCAMENTO_FATURAMENTO_PARCELAS As DataGridViewTextBoxColumn
+    Friend WithEvents NR_PARCELA_FATURAMENTO_PARCELAS As DataGridViewTextBoxColumn
+    Friend WithEvents DT_VENCIMENTO_FATURAMENTO_PARCELAS As DataGridViewTextBoxColumn
+    Friend WithEvents VL_PARCELA_FATURAMENTO_PARCELAS As DataGridViewTextBoxColumn
+    Friend WithEvents tab_Adiantamentos As TabPage
+    Friend WithEvents dgv_Adiantamento As DataGridView
+End Class

@@ -1,0 +1,57 @@
+Partial Class frm_Historico_Materiais
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents BindingNavigatorCountItem As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents BindingNavigatorMoveFirstItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorMovePreviousItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BindingNavigatorPositionItem As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents BindingNavigatorSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BindingNavigatorMoveNextItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorMoveLastItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents nav_Bar As System.Windows.Forms.BindingNavigator
+    Friend WithEvents ToolStripLabel1 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents btn_Ajuda As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Pesquisar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Limpar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButton1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripTextBox1 As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButton3 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton4 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Sair As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents lbl_Entidade As System.Windows.Forms.Label
+    Friend WithEvents btn_Entidade As System.Windows.Forms.Button
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents txt_Entidade As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Filial As System.Windows.Forms.Label
+    Friend WithEvents btn_Filial As System.Windows.Forms.Button
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents txt_Filial As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Empresa As System.Windows.Forms.Label
+    Friend WithEvents btn_Empresa As System.Windows.Forms.Button
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents txt_Empresa As System.Windows.Forms.TextBox
+    Friend WithEvents tab_Faturamento As System.Windows.Forms.TabPage
+    Friend WithEvents tab_Compras As System.Windows.Forms.TabPage
+    Friend WithEvents tab_Cotacao As System.Windows.Forms.TabPage
+    Friend WithEvents tab_Historico As System.Windows.Forms.TabControl
+    Friend WithEvents tab_Solicitacao As System.Windows.Forms.TabPage
+    Friend WithEvents tab_Ordem_Compra As System.Windows.Forms.TabPage
+    Friend WithEvents tab_Orcamentos As System.Windows.Forms.TabPage
+    Friend WithEvents dgv_Vendas As System.Windows.Forms.DataGridView
+    Friend WithEvents dgv_Compras As System.Windows.Forms.DataGridView
+    Friend WithEvents dgv_Cotacao As System.Windows.Forms.DataGridView
+    Friend WithEvents dgv_Solicitacao As System.Windows.Forms.DataGridView
+    Friend WithEvents dgv_OrdemCompra As System.Windows.Forms.DataGridView
+    Friend WithEvents dgv_Orcamentos As System.Windows.Forms.DataGridView
+    Friend WithEvents lbl_Produto As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents txt_Produto As TextBox
+End Class

@@ -1,0 +1,56 @@
+Partial Class frm_Historico_Materiais
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btn_Produto As System.Windows.Forms.Button
+    Friend WithEvents tab_Requisicao As System.Windows.Forms.TabPage
+    Friend WithEvents dgv_Requisicoes As System.Windows.Forms.DataGridView
+    Friend WithEvents tab_OutrasNF As System.Windows.Forms.TabPage
+    Friend WithEvents dgv_OutrasNF As System.Windows.Forms.DataGridView
+    Friend WithEvents tab_Pedidos As System.Windows.Forms.TabPage
+    Friend WithEvents dgv_Pedidos As System.Windows.Forms.DataGridView
+    Friend WithEvents tag_PreVenda As System.Windows.Forms.TabPage
+    Friend WithEvents dgv_Pre_Venda As System.Windows.Forms.DataGridView
+    Friend WithEvents tab_PDV As System.Windows.Forms.TabPage
+    Friend WithEvents dgv_PDV As System.Windows.Forms.DataGridView
+    Friend WithEvents txt_DtInicial As System.Windows.Forms.TextBox
+    Friend WithEvents txt_DtFinal As System.Windows.Forms.TextBox
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents tab_Ordem_Producao_Produzidos As System.Windows.Forms.TabPage
+    Friend WithEvents dgv_Ordem_Producao_Produzido As System.Windows.Forms.DataGridView
+    Friend WithEvents tab_Ordem_Producao_Consumo As System.Windows.Forms.TabPage
+    Friend WithEvents dgv_Ordem_Producao_Consumo As System.Windows.Forms.DataGridView
+    Friend WithEvents gb_Filtro As System.Windows.Forms.GroupBox
+    Friend WithEvents pnl_Principal As System.Windows.Forms.Panel
+    Friend WithEvents tab_Ordem_Servico As System.Windows.Forms.TabPage
+    Friend WithEvents dgv_Ordem_Servico As System.Windows.Forms.DataGridView
+    Friend WithEvents btn_Imprimir As System.Windows.Forms.ToolStripButton
+    Friend WithEvents txt_Serie As System.Windows.Forms.TextBox
+    Friend WithEvents lab_Serie As System.Windows.Forms.Label
+    Friend WithEvents tab_Historico_Vl_Venda As System.Windows.Forms.TabPage
+    Friend WithEvents dgv_Historico_Vl_Venda As System.Windows.Forms.DataGridView
+    Friend WithEvents lab_Status As System.Windows.Forms.Label
+    Friend WithEvents grb_Status As System.Windows.Forms.GroupBox
+    Friend WithEvents rd_Todos As System.Windows.Forms.RadioButton
+    Friend WithEvents rd_Parcial As System.Windows.Forms.RadioButton
+    Friend WithEvents rd_ConcluidoFaturado As System.Windows.Forms.RadioButton
+    Friend WithEvents rd_Pendente As System.Windows.Forms.RadioButton
+    Friend WithEvents rd_Reprovado As System.Windows.Forms.RadioButton
+    Friend WithEvents rd_Cancelado As System.Windows.Forms.RadioButton
+    Friend WithEvents tab_Contagem_Estoque As System.Windows.Forms.TabPage
+    Friend WithEvents dgvContagemEstoque As System.Windows.Forms.DataGridView
+    Friend WithEvents CD_LANCAMENTO_CONTAGEM As DataGridViewTextBoxColumn
+    Friend WithEvents CD_FILIAL_CONTAGEM As DataGridViewTextBoxColumn
+    Friend WithEvents DT_LANCAMENTO_CONTAGEM As DataGridViewTextBoxColumn
+    Friend WithEvents DS_OBS_CONTAGEM As DataGridViewTextBoxColumn
+    Friend WithEvents tabLote As System.Windows.Forms.TabPage
+    Friend WithEvents dgv_Lotes As System.Windows.Forms.DataGridView
+    Friend WithEvents CD_LOTE As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_LOTE As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DT_FABRICACAO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DT_VENCIMENTO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_MINIMO_VENDA_LOTE As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_LOTE_ORIGINAL As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn9 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_VENDA_LOTE As System.Windows.Forms.DataGridViewTextBoxColumn
+End Class

@@ -1,0 +1,50 @@
+Partial Class frm_Importa_Dados_Ultimos_Lancamentos
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txt_FrPagto_Gerar As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Transportador_Gerar As System.Windows.Forms.Button
+    Friend WithEvents lab_FrPagto_Gerar As System.Windows.Forms.Label
+    Friend WithEvents lab_Transportador_Gerar As System.Windows.Forms.Label
+    Friend WithEvents btn_FrPagto_Gerar As System.Windows.Forms.Button
+    Friend WithEvents txt_Transportador_Gerar As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_FrPagto_Gerar As System.Windows.Forms.Label
+    Friend WithEvents txt_DtEntrega_Gerar As System.Windows.Forms.TextBox
+    Friend WithEvents lab_DtEntrega_Gerar As System.Windows.Forms.Label
+    Friend WithEvents lbl_Vendedor_Indicador_Venda_Gerar As System.Windows.Forms.Label
+    Friend WithEvents btn_Vendedor_Indicador_Venda_Gerar As System.Windows.Forms.Button
+    Friend WithEvents lab_Vendedor_Indicador_Venda_Gerar As System.Windows.Forms.Label
+    Friend WithEvents txt_Vendedor_Indicador_Venda_Gerar As System.Windows.Forms.TextBox
+    Friend WithEvents lab_DtInicial As System.Windows.Forms.Label
+    Friend WithEvents lab_DtFinal As System.Windows.Forms.Label
+    Friend WithEvents txt_DtInicial As System.Windows.Forms.TextBox
+    Friend WithEvents txt_DtFinal As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Ajuda As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Pesquisar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Executar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BindingNavigatorMoveFirstItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorMovePreviousItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BindingNavigatorPositionItem As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents BindingNavigatorCountItem As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents BindingNavigatorSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BindingNavigatorMoveNextItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorMoveLastItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Informacao As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Sair As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Nav_Bar As System.Windows.Forms.BindingNavigator
+    Friend WithEvents pnl_Filtros_Pesquisa As System.Windows.Forms.Panel
+    Friend WithEvents dgv_Pesquisa As System.Windows.Forms.DataGridView
+    Friend WithEvents X_GERAR As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents CD_LANCAMENTO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_CLIENTE As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_CLIENTE As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DT_EMISSAO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_MATERIAL As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_IDENTIFICACAO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_MATERIAL As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_CME As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_CME As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_UNIDADE As System.Windows.Forms.DataGridViewTextBoxColumn
+End Class

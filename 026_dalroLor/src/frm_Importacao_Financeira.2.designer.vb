@@ -1,0 +1,52 @@
+Partial Class frm_Importacao_Financeira
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents bar_Menu As System.Windows.Forms.ToolStrip
+    Friend WithEvents btn_Importar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Pesquisar_Importacao As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Baixar_Titulos_Selecionados As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Ajuda As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Informacao As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripLabel1 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents tscb_Manual As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents separador4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Todos As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Nenhum As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Sair As System.Windows.Forms.ToolStripButton
+    Friend WithEvents pnl_Principal As System.Windows.Forms.Panel
+    Friend WithEvents dgv_Pesquisa As System.Windows.Forms.DataGridView
+    Friend WithEvents txt_Caminho_Arquivo As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents btn_Arquivo As System.Windows.Forms.Button
+    Friend WithEvents btn_Diretorio As System.Windows.Forms.Button
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents lbl_Historico As System.Windows.Forms.Label
+    Friend WithEvents txt_Conta_Contabil As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Historico As System.Windows.Forms.Button
+    Friend WithEvents lab_Conta_Contabil As System.Windows.Forms.Label
+    Friend WithEvents lab_Historico As System.Windows.Forms.Label
+    Friend WithEvents btn_Conta_Contabil As System.Windows.Forms.Button
+    Friend WithEvents txt_Historico As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Conta_Contabil As System.Windows.Forms.Label
+    Friend WithEvents pnl_Grid As System.Windows.Forms.Panel
+    Friend WithEvents pnl_Tipo_Arquivo_Importacao As System.Windows.Forms.Panel
+    Friend WithEvents cmb_Tipo_Arquivo_Importacao As System.Windows.Forms.ComboBox
+    Friend WithEvents label_Tipo_Arquivo As System.Windows.Forms.Label
+    Friend WithEvents pnl_Filial As System.Windows.Forms.Panel
+    Friend WithEvents txt_Filial As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Filial As System.Windows.Forms.Label
+    Friend WithEvents btn_Filial As System.Windows.Forms.Button
+    Friend WithEvents lab_Filial As System.Windows.Forms.Label
+    Friend WithEvents pnl_Empresa As System.Windows.Forms.Panel
+    Friend WithEvents txt_Empresa As System.Windows.Forms.TextBox
+    Friend WithEvents lab_Empresa As System.Windows.Forms.Label
+    Friend WithEvents btn_Empresa As System.Windows.Forms.Button
+    Friend WithEvents lbl_Empresa As System.Windows.Forms.Label
+    Friend WithEvents pnl_Moeda As System.Windows.Forms.Panel
+    Friend WithEvents lbl_Moeda As System.Windows.Forms.Label
+    Friend WithEvents btn_Moeda As System.Windows.Forms.Button
+    Friend WithEvents Label60 As System.Windows.Forms.Label
+    Friend WithEvents txt_Moeda As System.Windows.Forms.TextBox
+End Class

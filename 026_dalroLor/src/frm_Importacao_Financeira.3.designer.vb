@@ -1,0 +1,64 @@
+Partial Class frm_Importacao_Financeira
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents pnl_Conta_Corrente As Panel
+    Friend WithEvents txt_Conta_Corrente As TextBox
+    Friend WithEvents lbl_Conta_Corrente As Label
+    Friend WithEvents btn_Conta_Corrente As Button
+    Friend WithEvents Label14 As Label
+    Friend WithEvents pnl_Arquivo As Panel
+    Friend WithEvents pnl_Historico_Contabil As Panel
+    Friend WithEvents pnl_Conta_Contabil As Panel
+    Friend WithEvents BindingNavigatorMoveLastItem As ToolStripButton
+    Friend WithEvents BindingNavigatorMoveNextItem As ToolStripButton
+    Friend WithEvents BindingNavigatorSeparator1 As ToolStripSeparator
+    Friend WithEvents BindingNavigatorCountItem As ToolStripLabel
+    Friend WithEvents BindingNavigatorPositionItem As ToolStripTextBox
+    Friend WithEvents BindingNavigatorSeparator As ToolStripSeparator
+    Friend WithEvents BindingNavigatorMovePreviousItem As ToolStripButton
+    Friend WithEvents BindingNavigatorMoveFirstItem As ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents pnl_Conta_Gerencial As Panel
+    Friend WithEvents txt_Conta_Gerencial As TextBox
+    Friend WithEvents lbl_Conta_Gerencial As Label
+    Friend WithEvents btn_Conta_Gerencial As Button
+    Friend WithEvents lab_Conta_Gerencial As Label
+    Friend WithEvents pnl_Centro_Custo As Panel
+    Friend WithEvents txt_Centro_Custo As TextBox
+    Friend WithEvents lbl_Centro_Custo As Label
+    Friend WithEvents btn_Centro_Custo As Button
+    Friend WithEvents lab_Centro_Custo As Label
+
+    Friend WithEvents X_IMPORTAR As DataGridViewCheckBoxColumn
+    Friend WithEvents Cd_Importacao As DataGridViewTextBoxColumn
+    Friend WithEvents Cd_Empresa As DataGridViewTextBoxColumn
+    Friend WithEvents Cd_Filial As DataGridViewTextBoxColumn
+    Friend WithEvents Cd_Usuario As DataGridViewTextBoxColumn
+    Friend WithEvents CD_LANCAMENTO As DataGridViewTextBoxColumn
+    Friend WithEvents CD_ENTIDADE As DataGridViewTextBoxColumn
+    Friend WithEvents Cd_Moeda As DataGridViewTextBoxColumn
+    Friend WithEvents Cd_Conta_Corrente As DataGridViewTextBoxColumn
+    Friend WithEvents Cd_Historico_Lancamento As DataGridViewTextBoxColumn
+    Friend WithEvents Cd_Conta_Contabil As DataGridViewTextBoxColumn
+    Friend WithEvents CD_PARCELA As DataGridViewTextBoxColumn
+    Friend WithEvents DS_ENTIDADE As DataGridViewTextBoxColumn
+    Friend WithEvents NR_DOCUMENTO As DataGridViewTextBoxColumn
+    Friend WithEvents DS_ESPECIE As DataGridViewTextBoxColumn
+    Friend WithEvents NR_PARCELA As DataGridViewTextBoxColumn
+    Friend WithEvents NR_PARCELAS As DataGridViewTextBoxColumn
+    Friend WithEvents DT_VENCIMENTO As DataGridViewTextBoxColumn
+    Friend WithEvents DT_PAGAMENTO As DataGridViewTextBoxColumn
+    Friend WithEvents VL_PARCELA As DataGridViewTextBoxColumn
+    Friend WithEvents VL_JURO As DataGridViewTextBoxColumn
+    Friend WithEvents VL_DESCONTO As DataGridViewTextBoxColumn
+    Friend WithEvents VL_PAGAMENTO As DataGridViewTextBoxColumn
+    Friend WithEvents VL_SALDO As DataGridViewTextBoxColumn
+    Friend WithEvents VL_TOTAL_PAGO As DataGridViewTextBoxColumn
+    Friend WithEvents DS_X_Localizado As DataGridViewTextBoxColumn
+    Friend WithEvents X_LOCALIZADO As DataGridViewTextBoxColumn
+    Friend WithEvents Ds_Obs As DataGridViewTextBoxColumn
+    Friend WithEvents CD_IDENTIFICADOR As DataGridViewTextBoxColumn
+    Friend WithEvents CD_CENTRO_CUSTO As DataGridViewTextBoxColumn
+    Friend WithEvents CD_CONTA_GERENCIAL As DataGridViewTextBoxColumn
+End Class

@@ -1,0 +1,54 @@
+Partial Class frm_Importar_CTe
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lab_Historico As System.Windows.Forms.Label
+    Friend WithEvents btn_Conta_Contabil As System.Windows.Forms.Button
+    Friend WithEvents txt_Historico As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Conta_Contabil As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents txt_DtVencimento As System.Windows.Forms.TextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents btn_Fornecedor_Destino As System.Windows.Forms.Button
+    Friend WithEvents txt_Fornecedor_Destino As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Fornecedor_Destino As System.Windows.Forms.Label
+    Friend WithEvents lab_Fornecedor_Destino As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents cmb_DataEntrada As System.Windows.Forms.ComboBox
+    Friend WithEvents txtDataEntrada As System.Windows.Forms.TextBox
+    Friend WithEvents gbxZen As System.Windows.Forms.GroupBox
+    Friend WithEvents dgv_Produtos As System.Windows.Forms.DataGridView
+    Friend WithEvents NR_DOCUMENTO_NF As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents nTpDoc As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents ndEmi As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents nDocFisc As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents nChaveNFe As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents nChaveCte As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents dgv_Pesquisa As System.Windows.Forms.DataGridView
+    Friend WithEvents lab_DtInicial As System.Windows.Forms.Label
+    Friend WithEvents lab_DtFinal As System.Windows.Forms.Label
+    Friend WithEvents txt_dataInicialZen As System.Windows.Forms.TextBox
+    Friend WithEvents txt_dataFinalZen As System.Windows.Forms.TextBox
+    Friend WithEvents LblTimerZen As System.Windows.Forms.Label
+    Friend WithEvents btnConsultaCTeZen As System.Windows.Forms.Button
+    Private WithEvents timerPesquisaZen As System.Windows.Forms.Timer
+    Friend WithEvents btn_Todos As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Nenhum As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Sair As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Importar As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents NR_DOCUMENTO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DT_EMISSAO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_FORNECEDOR As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_CHAVE_CTE As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents tpNF As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_TOTAL As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents xmlCTe As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents pnlObra As System.Windows.Forms.Panel
+    Friend WithEvents txtObra As System.Windows.Forms.TextBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents btnObra As System.Windows.Forms.Button
+    Friend WithEvents lblObra As System.Windows.Forms.Label
+    Friend WithEvents pnl_CentrodeCusto As System.Windows.Forms.Panel
+    Friend WithEvents txt_Centro_Custo As System.Windows.Forms.TextBox
+End Class

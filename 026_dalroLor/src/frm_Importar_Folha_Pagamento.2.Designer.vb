@@ -1,0 +1,52 @@
+Partial Class frm_Importar_Folha_Pagamento
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents bar_Menu As System.Windows.Forms.ToolStrip
+    Friend WithEvents separador2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Ajuda As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Informacao As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Sair As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Executar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents dgv_Pesquisa As System.Windows.Forms.DataGridView
+    Friend WithEvents ed_Arquivo As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents btn_Arquivo_XML As System.Windows.Forms.Button
+    Friend WithEvents btn_Importar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents lbl_Configuracao As System.Windows.Forms.Label
+  Friend WithEvents Label3 As System.Windows.Forms.Label
+  Friend WithEvents ed_Configuracao As System.Windows.Forms.TextBox
+  Friend WithEvents lbl_Conta_Corrente As Label
+  Friend WithEvents btn_Conta_Corrente As Button
+  Friend WithEvents Label9 As Label
+  Friend WithEvents txt_Conta_Corrente As TextBox
+  Friend WithEvents txt_DtVencimento As TextBox
+  Friend WithEvents Label10 As Label
+  Friend WithEvents Label24 As System.Windows.Forms.Label
+  Friend WithEvents cmb_Padrao As System.Windows.Forms.ComboBox
+  Friend WithEvents ed_Filial As TextBox
+  Friend WithEvents Label2 As Label
+  Friend WithEvents btn_Filial As Button
+  Friend WithEvents lbl_Filial As Label
+  Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+  Friend WithEvents btn_Nenhum As ToolStripButton
+  Friend WithEvents btn_Todos As ToolStripButton
+  Friend WithEvents lbl_Conta_Gerencial As Label
+  Friend WithEvents btn_Conta_Gerencial As Button
+  Friend WithEvents Label44 As Label
+  Friend WithEvents txt_Conta_Gerencial As TextBox
+  Friend WithEvents lbl_Centro_Custo As Label
+  Friend WithEvents btn_Centro_Custo As Button
+  Friend WithEvents Label4 As Label
+  Friend WithEvents txt_Centro_Custo As TextBox
+  Friend WithEvents lbl_Historico As Label
+  Friend WithEvents btn_Historico As Button
+  Friend WithEvents Label12 As Label
+  Friend WithEvents txt_Historico As TextBox
+  Friend WithEvents lbl_Conta_Credito As Label
+  Friend WithEvents btn_Conta_Credito As Button
+  Friend WithEvents Label30 As Label
+  Friend WithEvents txt_Conta_Credito As TextBox
+  Friend WithEvents lbl_Conta_Debito As Label
+End Class

@@ -1,0 +1,50 @@
+Partial Class frm_Importar_Lancamentos
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents bar_Menu As System.Windows.Forms.ToolStrip
+    Friend WithEvents btn_Excluir As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Pesquisar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Imprimir As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Executar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Ajuda As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Informacao As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Sair As System.Windows.Forms.ToolStripButton
+    Friend WithEvents lbl_DtEmissao As System.Windows.Forms.Label
+    Friend WithEvents lbl_Codigo As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents lbl_FrPagto As System.Windows.Forms.Label
+    Friend WithEvents btn_FrPagto As System.Windows.Forms.Button
+    Friend WithEvents lab_FrPagto As System.Windows.Forms.Label
+    Friend WithEvents txt_FrPagto As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Carteira As System.Windows.Forms.Label
+    Friend WithEvents btn_Carteira As System.Windows.Forms.Button
+    Friend WithEvents lab_Carteira As System.Windows.Forms.Label
+    Friend WithEvents txt_Carteira As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_CME As System.Windows.Forms.Label
+    Friend WithEvents btn_CME As System.Windows.Forms.Button
+    Friend WithEvents lab_CME As System.Windows.Forms.Label
+    Friend WithEvents txt_CME As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Vendedor As System.Windows.Forms.Label
+    Friend WithEvents btn_Vendedor As System.Windows.Forms.Button
+    Friend WithEvents lab_Vendedor As System.Windows.Forms.Label
+    Friend WithEvents txt_Vendedor As System.Windows.Forms.TextBox
+    Friend WithEvents X_Natureza_Produto As System.Windows.Forms.CheckBox
+    Friend WithEvents lbl_Frete As System.Windows.Forms.Label
+    Friend WithEvents btn_Frete As System.Windows.Forms.Button
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents txt_Frete As System.Windows.Forms.TextBox
+    Friend WithEvents txt_Transportador As System.Windows.Forms.TextBox
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents btn_Transportador As System.Windows.Forms.Button
+    Friend WithEvents lbl_Transportador As System.Windows.Forms.Label
+    Friend WithEvents X_Natureza_Servico As System.Windows.Forms.CheckBox
+    Friend WithEvents lbl_CME_Servico As System.Windows.Forms.Label
+    Friend WithEvents btn_CME_Servico As System.Windows.Forms.Button
+    Friend WithEvents lab_CME_Servico As System.Windows.Forms.Label
+    Friend WithEvents txt_CME_Servico As System.Windows.Forms.TextBox
+End Class

@@ -1,0 +1,52 @@
+Partial Class frm_Importar_Lancamentos
+	Inherits System.Windows.Forms.Form
+
+	Friend WithEvents gb_Cliente As System.Windows.Forms.GroupBox
+    Friend WithEvents txt_Cliente As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Cliente As System.Windows.Forms.Button
+    Friend WithEvents lbl_Telefone As System.Windows.Forms.Label
+    Friend WithEvents lbl_CNPJ As System.Windows.Forms.Label
+    Friend WithEvents lbl_Cidade As System.Windows.Forms.Label
+    Friend WithEvents lbl_Cliente As System.Windows.Forms.Label
+	Friend WithEvents Label5 As System.Windows.Forms.Label
+	Friend WithEvents Label4 As System.Windows.Forms.Label
+	Friend WithEvents Label3 As System.Windows.Forms.Label
+	Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents pnl_Documentos_Importar As System.Windows.Forms.Panel
+    Friend WithEvents cmb_Tipo As System.Windows.Forms.ComboBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents txt_Transportador_Redespacho As System.Windows.Forms.TextBox
+    Friend WithEvents Label45 As System.Windows.Forms.Label
+    Friend WithEvents btn_Transportador_Redespacho As System.Windows.Forms.Button
+    Friend WithEvents lbl_Transportador_Redespacho As System.Windows.Forms.Label
+    Friend WithEvents sta_Info As System.Windows.Forms.StatusStrip
+    Friend WithEvents st_Pesquisa As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents dgv_Detalhamento As System.Windows.Forms.DataGridView
+    Friend WithEvents lbl_Moeda As System.Windows.Forms.Label
+    Friend WithEvents btn_Moeda As System.Windows.Forms.Button
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents txt_Moeda As System.Windows.Forms.TextBox
+    Friend WithEvents cmb_Importar_Parcial As System.Windows.Forms.ComboBox
+    Friend WithEvents lab_Importar_Parcial As System.Windows.Forms.Label
+    Friend WithEvents txt_OBS As System.Windows.Forms.TextBox
+    Friend WithEvents lab_OBS As System.Windows.Forms.Label
+    Friend WithEvents btn_Agrupar_Produtos As System.Windows.Forms.ToolStripButton
+    Friend WithEvents pnl_Importacao As System.Windows.Forms.Panel
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents lab_Lote As System.Windows.Forms.Label
+    Friend WithEvents txt_Lote As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Lote As System.Windows.Forms.Button
+    Friend WithEvents lbl_Lote As Label
+    Friend WithEvents txt_TipoDoc As TextBox
+    Friend WithEvents lab_TipoDoc As Label
+    Friend WithEvents btn_TipoDoc As Button
+    Friend WithEvents lbl_TipoDoc As Label
+    Friend WithEvents lab_Obra As Label
+    Friend WithEvents lbl_Obra As Label
+    Friend WithEvents txt_Obra As TextBox
+    Friend WithEvents btn_Obra As Button
+    Friend WithEvents lbl_Vendedor_Indicador_Venda As Label
+    Friend WithEvents btn_Indicador_Venda As Button
+    Friend WithEvents lab_Vendedor_Indicador_Venda As Label
+    Friend WithEvents txt_Vendedor_Indicador_Venda As TextBox
+End Class

@@ -1,0 +1,53 @@
+Partial Class frm_Importar_NFCom
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txt_Carteira As TextBox
+    Friend WithEvents txt_CME As TextBox
+    Friend WithEvents Label5 As Label
+    Friend WithEvents lbl_OBSSped As Label
+    Friend WithEvents btn_CME As Button
+    Friend WithEvents btn_OBSSped As Button
+    Friend WithEvents lbl_CME As Label
+    Friend WithEvents Label38 As Label
+    Friend WithEvents lbl_FrPagto As Label
+    Friend WithEvents txt_OBSSped As TextBox
+    Friend WithEvents btn_FrPagto As Button
+    Friend WithEvents txt_FrPagto As TextBox
+    Friend WithEvents lbl_Carteira As Label
+    Friend WithEvents btn_Carteira As Button
+    Friend WithEvents Label17 As Label
+    Friend WithEvents lbl_Historico As Label
+    Friend WithEvents Label19 As Label
+    Friend WithEvents txt_Conta_Contabil As TextBox
+    Friend WithEvents txt_Ordem_Compra As TextBox
+    Friend WithEvents btn_Historico As Button
+    Friend WithEvents Label4 As Label
+    Friend WithEvents lab_Conta_Contabil As Label
+    Friend WithEvents btn_Ordem_Compra As Button
+    Friend WithEvents lab_Historico As Label
+    Friend WithEvents lbl_Ordem_Compra As Label
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents dgv_Pesquisa As DataGridView
+    Friend WithEvents bar_Menu As ToolStrip
+    Friend WithEvents btn_Executar As ToolStripButton
+    Friend WithEvents btn_Importar As ToolStripButton
+    Friend WithEvents separador2 As ToolStripSeparator
+    Friend WithEvents btn_Ajuda As ToolStripButton
+    Friend WithEvents btn_Informacao As ToolStripButton
+    Friend WithEvents separador4 As ToolStripSeparator
+    Friend WithEvents btn_Sair As ToolStripButton
+    Friend WithEvents btn_Diretorio_XML As Button
+    Friend WithEvents ContadorItem As DataGridViewTextBoxColumn
+    Friend WithEvents CodigoItem As DataGridViewTextBoxColumn
+    Friend WithEvents DescricaoItem As DataGridViewTextBoxColumn
+    Friend WithEvents CodigoItemSistema As DataGridViewTextBoxColumn
+    Friend WithEvents DescricaoItemSistema As DataGridViewTextBoxColumn
+    Friend WithEvents DescricaoNatureza As DataGridViewTextBoxColumn
+    Friend WithEvents CFOP As DataGridViewTextBoxColumn
+    Friend WithEvents Quantidade As DataGridViewTextBoxColumn
+    Friend WithEvents ValorUnitario As DataGridViewTextBoxColumn
+    Friend WithEvents ValorTotal As DataGridViewTextBoxColumn
+    Friend WithEvents pnlDesdobramentoCusto As Panel
+    Friend WithEvents lblContaGerencial As Label
+    Friend WithEvents btnContaGerencial As Button
+End Class

@@ -1,0 +1,53 @@
+Partial Class frm_Importar_NFCom_NotaFiscal_Entrada
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txt_Carteira As System.Windows.Forms.TextBox
+    Friend WithEvents txt_CME As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents lbl_OBSSped As System.Windows.Forms.Label
+    Friend WithEvents btn_CME As System.Windows.Forms.Button
+    Friend WithEvents btn_OBSSped As System.Windows.Forms.Button
+    Friend WithEvents lbl_CME As System.Windows.Forms.Label
+    Friend WithEvents Label38 As System.Windows.Forms.Label
+    Friend WithEvents lbl_FrPagto As System.Windows.Forms.Label
+    Friend WithEvents txt_OBSSped As System.Windows.Forms.TextBox
+    Friend WithEvents btn_FrPagto As System.Windows.Forms.Button
+    Friend WithEvents txt_FrPagto As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Carteira As System.Windows.Forms.Label
+    Friend WithEvents btn_Carteira As System.Windows.Forms.Button
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Historico As System.Windows.Forms.Label
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents txt_Conta_Contabil As System.Windows.Forms.TextBox
+    Friend WithEvents txt_Ordem_Compra As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Historico As System.Windows.Forms.Button
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents lab_Conta_Contabil As System.Windows.Forms.Label
+    Friend WithEvents btn_Ordem_Compra As System.Windows.Forms.Button
+    Friend WithEvents lab_Historico As System.Windows.Forms.Label
+    Friend WithEvents lbl_Ordem_Compra As System.Windows.Forms.Label
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents dgv_Pesquisa As System.Windows.Forms.DataGridView
+    Friend WithEvents bar_Menu As System.Windows.Forms.ToolStrip
+    Friend WithEvents btn_Executar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Importar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Ajuda As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Informacao As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Sair As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Diretorio_XML As System.Windows.Forms.Button
+    Friend WithEvents ContadorItem As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CodigoItem As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DescricaoItem As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CodigoItemSistema As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DescricaoItemSistema As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DescricaoNatureza As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CFOP As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Quantidade As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents ValorUnitario As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents ValorTotal As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents pnlDesdobramentoCusto As Panel
+    Friend WithEvents lblContaGerencial As Label
+    Friend WithEvents btnContaGerencial As Button
+End Class

@@ -1,0 +1,50 @@
+Partial Class frm_Importar_NFSe_NotaFiscal_Entrada
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents bar_Menu As System.Windows.Forms.ToolStrip
+    Friend WithEvents btn_Executar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Importar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Ajuda As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Informacao As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Sair As System.Windows.Forms.ToolStripButton
+    Friend WithEvents pnlDadosImportacao As System.Windows.Forms.Panel
+    Friend WithEvents btnDiretorio As System.Windows.Forms.Button
+    Friend WithEvents btnArquivo As System.Windows.Forms.Button
+    Friend WithEvents txtCaminhoArquivoDiretorio As System.Windows.Forms.TextBox
+    Friend WithEvents labelCaminhoArquivoDiretorio As System.Windows.Forms.Label
+    Friend WithEvents txtCidade As System.Windows.Forms.TextBox
+    Friend WithEvents lblCidade As System.Windows.Forms.Label
+    Friend WithEvents btnCidade As System.Windows.Forms.Button
+    Friend WithEvents labelCidade As System.Windows.Forms.Label
+    Friend WithEvents grbDadosImportacaoNfse As System.Windows.Forms.GroupBox
+    Friend WithEvents txtNaturezaEstoque As System.Windows.Forms.TextBox
+    Friend WithEvents labelNaturezaEstoque As System.Windows.Forms.Label
+    Friend WithEvents btnNaturezaEstoque As System.Windows.Forms.Button
+    Friend WithEvents lblNaturezaEstoque As System.Windows.Forms.Label
+    Friend WithEvents lblServico As System.Windows.Forms.Label
+    Friend WithEvents btnServico As System.Windows.Forms.Button
+    Friend WithEvents txtServico As System.Windows.Forms.TextBox
+    Friend WithEvents labelServico As System.Windows.Forms.Label
+    Friend WithEvents txtFormaPagamento As System.Windows.Forms.TextBox
+    Friend WithEvents txtCarteira As System.Windows.Forms.TextBox
+    Friend WithEvents labelCarteira As System.Windows.Forms.Label
+    Friend WithEvents labelFormaPagamento As System.Windows.Forms.Label
+    Friend WithEvents btnCarteira As System.Windows.Forms.Button
+    Friend WithEvents lblCarteira As System.Windows.Forms.Label
+    Friend WithEvents btnFormaPagamento As System.Windows.Forms.Button
+    Friend WithEvents lblFormaPagamento As System.Windows.Forms.Label
+    Private WithEvents dgvNfse As System.Windows.Forms.DataGridView
+    Private WithEvents dgvNfseItens As DataGridView
+    Friend WithEvents txtNaturezaEstoqueRetido As TextBox
+    Friend WithEvents labelNaturezaEstoqueRetido As Label
+    Friend WithEvents btnNaturezaEstoqueRetido As Button
+    Friend WithEvents lblNaturezaEstoqueRetido As Label
+    Friend WithEvents Label7 As Label
+    Friend WithEvents cmb_ImportarServicos As ComboBox
+    Friend WithEvents gb_Importar_Produtos As GroupBox
+    Friend WithEvents LabelTipoServico As Label
+    Friend WithEvents btn_TipoServico As Button
+    Friend WithEvents txt_TipoServico As TextBox
+End Class

@@ -1,0 +1,57 @@
+Partial Class frm_Importar_NFSe_NotaFiscal_Entrada
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lbl_TipoServico As Label
+    Friend WithEvents btn_Importar_Produtos As Button
+    Friend WithEvents txt_SubGrupo As TextBox
+    Friend WithEvents Label6 As Label
+    Friend WithEvents btn_SubGrupo As Button
+    Friend WithEvents lbl_SubGrupo As Label
+    Friend WithEvents txt_Unidade As TextBox
+    Friend WithEvents LabelUnidade As Label
+    Friend WithEvents btn_Unidade As Button
+    Friend WithEvents lbl_Unidade As Label
+    Friend WithEvents bar_Menu_Similares As ContextMenuStrip
+    Friend WithEvents btn_Vincular_Produtos_Semelhantes As ToolStripMenuItem
+    Friend WithEvents CodigoServicoSistema As DataGridViewTextBoxColumn
+    Friend WithEvents CodigoServicoArquivo As DataGridViewTextBoxColumn
+    Friend WithEvents Observacao As DataGridViewTextBoxColumn
+    Friend WithEvents ValorUnitario As DataGridViewTextBoxColumn
+    Friend WithEvents ToolTip1 As ToolTip
+    Friend WithEvents cmbLayout As ComboBox
+    Friend WithEvents pnlLayout As Panel
+    Friend WithEvents Label1 As Label
+    Friend WithEvents GroupBox1 As GroupBox
+    Friend WithEvents lab_DtInicial As Label
+    Friend WithEvents lab_DtFinal As Label
+    Friend WithEvents txt_dataInicialZen As TextBox
+    Friend WithEvents txt_dataFinalZen As TextBox
+    Friend WithEvents LblTimerZen As Label
+    Friend WithEvents btnConsultaNfeZen As Button
+    Private WithEvents timerPesquisaZen As Timer
+    Friend WithEvents toolTipAvisoZen As ToolTip
+    Friend WithEvents pnlObra As Panel
+    Friend WithEvents txtObra As TextBox
+    Friend WithEvents Label11 As Label
+    Friend WithEvents btnObra As Button
+    Friend WithEvents lblObra As Label
+    Friend WithEvents pnlCentrodeCusto As Panel
+    Friend WithEvents txtCentroCusto As TextBox
+    Friend WithEvents Label9 As Label
+    Friend WithEvents btnCentroCusto As Button
+    Friend WithEvents lblCentroCusto As Label
+    Friend WithEvents pnlContaGerencial As Panel
+    Friend WithEvents lblContaGerencial As Label
+    Friend WithEvents btnContaGerencial As Button
+    Friend WithEvents Label44 As Label
+    Friend WithEvents txtContaGerencial As TextBox
+    Friend WithEvents Label2 As Label
+    Friend WithEvents cmbTipoDataEntrada As ComboBox
+    Friend WithEvents Id As DataGridViewTextBoxColumn
+    Friend WithEvents NotaDuplicada As DataGridViewCheckBoxColumn
+    Friend WithEvents Documento As DataGridViewTextBoxColumn
+    Friend WithEvents Serie As DataGridViewTextBoxColumn
+    Friend WithEvents DataEmissao As DataGridViewTextBoxColumn
+    Friend WithEvents CodigoFornecedor As DataGridViewTextBoxColumn
+    Friend WithEvents NomeFornecedor As DataGridViewTextBoxColumn
+End Class

@@ -1,0 +1,56 @@
+Partial Class frm_Importar_NFe
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cmbDataEntrada As System.Windows.Forms.ComboBox
+    Friend WithEvents lblTabelaContabil As System.Windows.Forms.Label
+    Friend WithEvents btnTabelaContabil As System.Windows.Forms.Button
+    Friend WithEvents labTabelaContabil As System.Windows.Forms.Label
+    Friend WithEvents txtTabelaContabil As System.Windows.Forms.TextBox
+    Friend WithEvents pnl_CentrodeCusto As System.Windows.Forms.Panel
+    Friend WithEvents txt_Centro_Custo As System.Windows.Forms.TextBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents btn_Centro_Custo As System.Windows.Forms.Button
+    Friend WithEvents lbl_Centro_Custo As System.Windows.Forms.Label
+    Friend WithEvents pnl_ContaGerencial As System.Windows.Forms.Panel
+    Friend WithEvents lbl_Conta_Gerencial As System.Windows.Forms.Label
+    Friend WithEvents btn_Conta_Gerencial As System.Windows.Forms.Button
+    Friend WithEvents Label44 As System.Windows.Forms.Label
+    Friend WithEvents txt_Conta_Gerencial As System.Windows.Forms.TextBox
+    Friend WithEvents btnConsultaNfeZen As System.Windows.Forms.Button
+    Friend WithEvents txt_Data_Entrada As System.Windows.Forms.TextBox
+    Friend WithEvents LblTimerZen As System.Windows.Forms.Label
+    Private WithEvents timerPesquisaZen As System.Windows.Forms.Timer
+    Friend WithEvents pnlObra As Panel
+    Friend WithEvents txtObra As TextBox
+    Friend WithEvents Label11 As Label
+    Friend WithEvents btnObra As Button
+    Friend WithEvents lblObra As Label
+    Friend WithEvents CD_MATERIAL As DataGridViewTextBoxColumn
+    Friend WithEvents CD_MATERIAL_VINCULADO As DataGridViewTextBoxColumn
+    Friend WithEvents CD_CODBARRA As DataGridViewTextBoxColumn
+    Friend WithEvents CD_CME As DataGridViewTextBoxColumn
+    Friend WithEvents DS_CME As DataGridViewTextBoxColumn
+    Friend WithEvents DS_MATERIAL As DataGridViewTextBoxColumn
+    Friend WithEvents DS_UNIDADE As DataGridViewTextBoxColumn
+    Friend WithEvents DS_CFOP As DataGridViewTextBoxColumn
+    Friend WithEvents NR_QUANTIDADE As DataGridViewTextBoxColumn
+    Friend WithEvents VL_UNITARIO As DataGridViewTextBoxColumn
+    Friend WithEvents VL_TOTAL_ITEM As DataGridViewTextBoxColumn
+    Friend WithEvents CD_NCM_ITEM As DataGridViewTextBoxColumn
+    Friend WithEvents NR_MARGEM_SITUACAO_TRIBUTARIA As DataGridViewTextBoxColumn
+    Friend WithEvents CD_ORIGEM As DataGridViewTextBoxColumn
+    Friend WithEvents NR_CHAVE_NFE_ITEM As DataGridViewTextBoxColumn
+    Friend WithEvents CD_ID As DataGridViewTextBoxColumn
+    Friend WithEvents lab_DtInicial As Label
+    Friend WithEvents lab_DtFinal As Label
+    Friend WithEvents txt_dataInicialZen As TextBox
+    Friend WithEvents txt_dataFinalZen As TextBox
+    Friend WithEvents toolTipAvisoZen As ToolTip
+    Friend WithEvents Label13 As Label
+    Friend WithEvents cmbStatusNotaCompra As ComboBox
+    Friend WithEvents Label14 As Label
+    Friend WithEvents btn_Vincular_Produtos_Semelhantes_Selecionados As ToolStripMenuItem
+    Friend WithEvents lblVendedor As Label
+    Friend WithEvents btnVendedor As Button
+    Friend WithEvents Label18 As Label
+End Class

@@ -1,0 +1,50 @@
+Partial Class frm_Importar_NFe_Outras_Notas
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents bar_Menu As ToolStrip
+    Friend WithEvents separador2 As ToolStripSeparator
+    Friend WithEvents btn_Ajuda As ToolStripButton
+    Friend WithEvents btn_Informacao As ToolStripButton
+    Friend WithEvents separador4 As ToolStripSeparator
+    Friend WithEvents btn_Sair As ToolStripButton
+    Friend WithEvents btn_Executar As ToolStripButton
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents dgv_Pesquisa As DataGridView
+    Friend WithEvents ed_ArquivoXML As TextBox
+    Friend WithEvents Label1 As Label
+    Friend WithEvents btn_Arquivo_XML As Button
+    Friend WithEvents lbl_CME As Label
+    Friend WithEvents btn_CME As Button
+    Friend WithEvents Label5 As Label
+    Friend WithEvents txt_CME As TextBox
+    Friend WithEvents btn_Importar As ToolStripButton
+    Friend WithEvents Label19 As Label
+    Friend WithEvents txt_Carteira As TextBox
+    Friend WithEvents Label17 As Label
+    Friend WithEvents btn_Carteira As Button
+    Friend WithEvents lbl_Carteira As Label
+    Friend WithEvents txt_FrPagto As TextBox
+    Friend WithEvents btn_FrPagto As Button
+    Friend WithEvents lbl_FrPagto As Label
+    Friend WithEvents NR_DOCUMENTO As DataGridViewTextBoxColumn
+    Friend WithEvents DT_EMISSAO As DataGridViewTextBoxColumn
+    Friend WithEvents DS_FORNECEDOR As DataGridViewTextBoxColumn
+    Friend WithEvents NR_CHAVE_NFE As DataGridViewTextBoxColumn
+    Friend WithEvents NR_ITENS As DataGridViewTextBoxColumn
+    Friend WithEvents VL_TOTAL As DataGridViewTextBoxColumn
+    Friend WithEvents txt_TipoDoc As TextBox
+    Friend WithEvents Label12 As Label
+    Friend WithEvents btn_TipoDoc As Button
+    Friend WithEvents lbl_TipoDoc As Label
+    Friend WithEvents lbl_Lote As Label
+    Friend WithEvents btn_Lote As Button
+    Friend WithEvents txt_Lote As TextBox
+    Friend WithEvents dgv_Produtos As DataGridView
+    Friend WithEvents gb_Importar_Produtos As GroupBox
+    Friend WithEvents btn_Importar_Produtos As Button
+    Friend WithEvents txt_SubGrupo As TextBox
+    Friend WithEvents btn_SubGrupo As Button
+    Friend WithEvents lbl_SubGrupo As Label
+    Friend WithEvents txt_Tipo_Item As TextBox
+    Friend WithEvents Label2 As Label
+End Class

@@ -1,0 +1,51 @@
+Partial Class frm_Impressao_Coletiva_Notas_Fiscais
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txt_DtEmissao_Final As System.Windows.Forms.TextBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents pnl_Principal As System.Windows.Forms.Panel
+    Friend WithEvents gb_Filtros As System.Windows.Forms.GroupBox
+    Friend WithEvents tab_Principal As System.Windows.Forms.TabControl
+    Friend WithEvents tab_Notas As System.Windows.Forms.TabPage
+    Friend WithEvents dgv_Nota As System.Windows.Forms.DataGridView
+    Friend WithEvents btn_Pesquisar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents lbl_Serie_NF As System.Windows.Forms.Label
+    Friend WithEvents lbl_Codigo_Lancamento_NF As System.Windows.Forms.Label
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Todos As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Nenhum As System.Windows.Forms.ToolStripButton
+    Friend WithEvents txt_SerieNF As System.Windows.Forms.TextBox
+    Friend WithEvents btn_SerieNF As System.Windows.Forms.Button
+    Friend WithEvents lbl_SerieNF As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents btn_Imprimir As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents btn_Imprimir_Danfe As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Imprimir_Nota_Fiscal As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lbl_Vendedor As System.Windows.Forms.Label
+    Friend WithEvents btn_Vendedor As System.Windows.Forms.Button
+    Friend WithEvents Label44 As System.Windows.Forms.Label
+    Friend WithEvents txt_Vendedor As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Regiao As System.Windows.Forms.Label
+    Friend WithEvents btn_Regiao As System.Windows.Forms.Button
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents txt_Regiao As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_NrDanfe_Impressas As System.Windows.Forms.Label
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Email As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Label3 As Label
+    Friend WithEvents cmb_Nome_Arquivos As ComboBox
+    Friend WithEvents txt_TipoDoc As System.Windows.Forms.TextBox
+    Friend WithEvents lab_TipoDoc As System.Windows.Forms.Label
+    Friend WithEvents btn_TipoDoc As System.Windows.Forms.Button
+    Friend WithEvents lbl_TipoDoc As System.Windows.Forms.Label
+    Friend WithEvents txt_Doc_Inicial As System.Windows.Forms.TextBox
+    Friend WithEvents label_Documentos As System.Windows.Forms.Label
+    Friend WithEvents label_A_Documentos As System.Windows.Forms.Label
+    Friend WithEvents txt_Doc_Final As System.Windows.Forms.TextBox
+    Friend WithEvents X_IMPRIMIR As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents CD_LANCAMENTO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DT_EMISSAO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_CLIENTE As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_CLIENTE As System.Windows.Forms.DataGridViewTextBoxColumn
+End Class

@@ -1,0 +1,49 @@
+Partial Class frm_Lotes
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents txt_NrQuantidade As System.Windows.Forms.TextBox
+    Friend WithEvents txt_Unidade As System.Windows.Forms.TextBox
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents btn_Unidade As System.Windows.Forms.Button
+    Friend WithEvents lbl_Unidade As System.Windows.Forms.Label
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents txt_NomeTecnico As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Detalhamento As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents btn_Detalhamento_CaracteristicasFisicas As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Imprimir As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents btn_LaudoDeAnalise As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Etiqueta As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_LaudoDeAnalisePreImpresso As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents txt_NrRegistro As System.Windows.Forms.TextBox
+    Friend WithEvents txt_Codigo As System.Windows.Forms.TextBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents stb_Usuarios As System.Windows.Forms.StatusStrip
+    Friend WithEvents ed_DtCadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_DtCadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Cadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_Usuario As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_DtAtualizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_DtAtualizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Atualizou As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_UsuarioAt As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents Label4 As Label
+    Friend WithEvents txt_NrQuantidade_Produto As TextBox
+    Friend WithEvents lbl_Produto As Label
+    Friend WithEvents btn_Produto As Button
+    Friend WithEvents lab_Produto As Label
+    Friend WithEvents txt_Produto As TextBox
+    Friend WithEvents btn_NotasFiscais As ToolStripMenuItem
+    Friend WithEvents btn_Historico_Alteracoes As ToolStripButton
+    Friend WithEvents btn_Consulta_Estoque_Lotes As ToolStripButton
+    Friend WithEvents btn_FichaDoLote As ToolStripMenuItem
+    Friend WithEvents btn_Copiar As ToolStripButton
+    Friend WithEvents Label5 As Label
+    Friend WithEvents cmb_Validar_Data_Validade As ComboBox
+    Friend WithEvents txtVencimentoSuspensaoTributos As TextBox
+    Friend WithEvents Label8 As Label
+    Friend WithEvents lb_PesoBrutoUnitario As Label
+    Friend WithEvents txt_PesoBrutoUnitario As TextBox
+    Friend WithEvents lb_PesoLiquidoUnitario As Label
+End Class

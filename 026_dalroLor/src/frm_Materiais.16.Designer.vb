@@ -1,0 +1,52 @@
+Partial Class frm_Materiais
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Panel9 As Panel
+    Friend WithEvents pnl_Grade_Tributaria As Panel
+    Friend WithEvents Panel7 As Panel
+    Friend WithEvents Panel6 As Panel
+    Friend WithEvents Panel5 As Panel
+    Friend WithEvents Panel4 As Panel
+    Friend WithEvents Panel3 As Panel
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents lay_Produto As Panel
+    Friend WithEvents btn_Produtos_Agregados As ToolStripMenuItem
+    Friend WithEvents btn_FichaComplementarImportacao As ToolStripMenuItem
+    Friend WithEvents lkb_SubGrupo As LinkLabel
+    Friend WithEvents lkb_Unidade As LinkLabel
+    Friend WithEvents lkb_Marca As LinkLabel
+    Friend WithEvents Panel86 As Panel
+    Friend WithEvents Label11 As Label
+    Friend WithEvents lbl_Unidade_Indice As Label
+    Friend WithEvents btn_Unidade_Indice As Button
+    Friend WithEvents txt_Unidade_Indice As TextBox
+    Friend WithEvents pnl_Entidade_Indicador_Propriedade As Panel
+    Friend WithEvents txt_Entidade_Indicador_Propriedade As TextBox
+    Friend WithEvents lbl_Entidade_Indicador_Propriedade As Label
+    Friend WithEvents btn_Entidade_Indicador_Propriedade As Button
+    Friend WithEvents Label13 As Label
+    Friend WithEvents pnl_Tributos_NF As Panel
+    Friend WithEvents gb_Aliquota_Quantidade As GroupBox
+    Friend WithEvents txt_PIS_Qtde As TextBox
+    Friend WithEvents Label6 As Label
+    Friend WithEvents txt_COFINS_Qtde As TextBox
+    Friend WithEvents Label107 As Label
+    Friend WithEvents txt_Qtde_Unitario As TextBox
+    Friend WithEvents Label111 As Label
+    Friend WithEvents txt_IPI_Qtde As TextBox
+    Friend WithEvents Label108 As Label
+    Friend WithEvents Panel88 As Panel
+    Friend WithEvents cmb_Exibir_Relatorio_Inventario As ComboBox
+    Friend WithEvents Label112 As Label
+    Friend WithEvents Panel89 As Panel
+    Friend WithEvents txt_NrIndice_Volume As TextBox
+    Friend WithEvents Label113 As Label
+    Friend WithEvents Panel90 As Panel
+    Friend WithEvents cmb_Calcular_MTLinear As ComboBox
+    Friend WithEvents Label114 As Label
+    Friend WithEvents Panel91 As Panel
+    Friend WithEvents lblSitTributariaPISSaida As Label
+    Friend WithEvents btnSitTributariaPISSaida As Button
+    Friend WithEvents Label115 As Label
+    Friend WithEvents txtSitTributariaPISSaida As TextBox
+End Class

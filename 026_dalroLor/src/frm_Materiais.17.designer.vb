@@ -1,0 +1,52 @@
+Partial Class frm_Materiais
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lkb_Grade_Tributaria As System.Windows.Forms.LinkLabel
+    Friend WithEvents pnl_Cest As System.Windows.Forms.Panel
+    Friend WithEvents txt_Cest As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents btn_Cest As System.Windows.Forms.Button
+    Friend WithEvents lbl_Cest As System.Windows.Forms.Label
+    Friend WithEvents pnl_Fundo_Combate_Pobreza As Panel
+    Friend WithEvents cmb_Fundo_Combate_Pobreza As ComboBox
+    Friend WithEvents label_Fundo_Combate_Pobreza As Label
+    Friend WithEvents btn_DIFAL_Estado As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_AL_ICMS_Empresa_Filial As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents txt_FatorConversaoUnidadeTributavel As System.Windows.Forms.TextBox
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents btnCustosAgregados As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnlRastreabilidade As System.Windows.Forms.Panel
+    Friend WithEvents txtCodigoAgregacao As System.Windows.Forms.TextBox
+    Friend WithEvents Label69 As System.Windows.Forms.Label
+    Friend WithEvents cmbAtivarRastreabilidade As System.Windows.Forms.ComboBox
+    Friend WithEvents Label62 As System.Windows.Forms.Label
+    Friend WithEvents lblContaContabilReceita As System.Windows.Forms.Label
+    Friend WithEvents btnContaContabilReceita As System.Windows.Forms.Button
+    Friend WithEvents txtContaContabilReceita As System.Windows.Forms.TextBox
+    Friend WithEvents Label119 As System.Windows.Forms.Label
+    Friend WithEvents lblContaContabilDespesa As System.Windows.Forms.Label
+    Friend WithEvents btnContaContabilDespesa As System.Windows.Forms.Button
+    Friend WithEvents txtContaContabilDespesa As System.Windows.Forms.TextBox
+    Friend WithEvents Label118 As System.Windows.Forms.Label
+    Friend WithEvents pnlFundoCombatePobrezaST As System.Windows.Forms.Panel
+    Friend WithEvents cmbFundoCombatePobrezaST As System.Windows.Forms.ComboBox
+    Friend WithEvents lbFundoCombatePobrezaST As System.Windows.Forms.Label
+    Friend WithEvents Panel26 As System.Windows.Forms.Panel
+    Friend WithEvents cmb_Tipo_Utilizacao As System.Windows.Forms.ComboBox
+    Friend WithEvents Label120 As System.Windows.Forms.Label
+    Friend WithEvents Panel25 As System.Windows.Forms.Panel
+    Friend WithEvents cmb_Tipo_Assinatura As System.Windows.Forms.ComboBox
+    Friend WithEvents Label117 As System.Windows.Forms.Label
+    Friend WithEvents Panel27 As System.Windows.Forms.Panel
+    Friend WithEvents lbl_Classificacao_item As System.Windows.Forms.Label
+    Friend WithEvents btn_Classificacao_item As System.Windows.Forms.Button
+    Friend WithEvents txt_Classificacao_item As System.Windows.Forms.TextBox
+    Friend WithEvents LinkLabel1 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lbl_Dacon_SitTributaria_COFINS_Saida As Label
+    Friend WithEvents btn_Dacon_SitTributaria_COFINS_Saida As Button
+    Friend WithEvents Label122 As Label
+    Friend WithEvents txt_Dacon_SitTributaria_COFINS_Saida As TextBox
+    Friend WithEvents lbl_Dacon_SitTributaria_COFINS_Entrada As Label
+    Friend WithEvents btn_Dacon_SitTributaria_COFINS_Entrada As Button
+    Friend WithEvents Label124 As Label
+End Class

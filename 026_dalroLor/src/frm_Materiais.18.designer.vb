@@ -1,0 +1,55 @@
+Partial Class frm_Materiais
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txt_Dacon_SitTributaria_COFINS_Entrada As System.Windows.Forms.TextBox
+    Friend WithEvents Panel28 As System.Windows.Forms.Panel
+    Friend WithEvents txtAreaAtendida As System.Windows.Forms.TextBox
+    Friend WithEvents lbAreaAtendida As System.Windows.Forms.Label
+    Friend WithEvents Panel79 As System.Windows.Forms.Panel
+    Friend WithEvents cbxTipoProdutoTalroLix As System.Windows.Forms.ComboBox
+    Friend WithEvents Label121 As System.Windows.Forms.Label
+    Friend WithEvents btnSitTributariaCOFINSSaida As System.Windows.Forms.Button
+    Friend WithEvents Label123 As System.Windows.Forms.Label
+    Friend WithEvents txtSitTributariaCOFINSSaida As System.Windows.Forms.TextBox
+    Friend WithEvents lblSitTributariaCOFINSSaida As System.Windows.Forms.Label
+    Friend WithEvents txtNFEntrada As System.Windows.Forms.Label
+    Friend WithEvents Label126 As System.Windows.Forms.Label
+    Friend WithEvents txtNFVenda As System.Windows.Forms.Label
+    Friend WithEvents Label125 As System.Windows.Forms.Label
+    Friend WithEvents CategoriaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Panel80 As System.Windows.Forms.Panel
+    Friend WithEvents cmbOrigemMercadoriaTalroLix As System.Windows.Forms.ComboBox
+    Friend WithEvents Label127 As System.Windows.Forms.Label
+    Friend WithEvents btnDadosEcommerce As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LotePadrãoPorFilialToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AlmoxarifadoPadrãoPorFilialToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PanelPF As System.Windows.Forms.Panel
+    Friend WithEvents Label128 As System.Windows.Forms.Label
+    Friend WithEvents Label131 As System.Windows.Forms.Label
+    Friend WithEvents txtCodigoTPN As System.Windows.Forms.TextBox
+    Friend WithEvents Panel87 As System.Windows.Forms.Panel
+    Friend WithEvents txt_Quantidade_Selos As System.Windows.Forms.TextBox
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents btnCd_ProdutoTPN As System.Windows.Forms.Button
+    Friend WithEvents lblTNP As System.Windows.Forms.Label
+    Friend WithEvents cmb_Selecao_Classificacao As System.Windows.Forms.ComboBox
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents Panel92 As System.Windows.Forms.Panel
+    Friend WithEvents txt_NCM As System.Windows.Forms.TextBox
+    Friend WithEvents Label129 As System.Windows.Forms.Label
+    Friend WithEvents lbl_NCM As System.Windows.Forms.Label
+    Friend WithEvents btn_NCM As System.Windows.Forms.Button
+    Friend WithEvents btnUnidadeTributavel As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PanelArmamentos As System.Windows.Forms.Panel
+    Friend WithEvents cmbControleArmamentos As System.Windows.Forms.ComboBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents pnl_ControleEstoquePorLote As System.Windows.Forms.Panel
+    Friend WithEvents pnl_ControleEstoquePorNumeroSerie As System.Windows.Forms.Panel
+    Friend WithEvents cmdControleEstoquePorLote As System.Windows.Forms.ComboBox
+    Friend WithEvents labelControleEstoquePorLote As System.Windows.Forms.Label
+    Friend WithEvents btnBuscarDetalhesByCodigoBarra As Button
+    Friend WithEvents btnBuscarDetalhesByDescricao As Button
+    Friend WithEvents txtCodigoAnvisa As TextBox
+    Friend WithEvents Label130 As Label
+    Friend WithEvents Label116 As Label
+End Class

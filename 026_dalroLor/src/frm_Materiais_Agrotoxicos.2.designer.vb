@@ -1,0 +1,52 @@
+Partial Class frm_Materiais_Agrotoxicos
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents bar_Menu As System.Windows.Forms.ToolStrip
+    Friend WithEvents btn_Novo As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Editar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Excluir As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Pesquisar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Imprimir As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Salvar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Cancelar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Ajuda As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Informacao As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Sair As System.Windows.Forms.ToolStripButton
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents ed_SubGrupo As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents txt_NrDosagem As System.Windows.Forms.TextBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents ed_Produto As System.Windows.Forms.TextBox
+    Friend WithEvents ed_CodMaterial As System.Windows.Forms.TextBox
+    Friend WithEvents Loading As MRG.Controls.UI.LoadingCircleToolStripMenuItem
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
+    Friend WithEvents st_Status As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents txt_Concentracao As TextBox
+    Friend WithEvents Label22 As Label
+    Friend WithEvents txt_ClasseLivros As TextBox
+    Friend WithEvents Label23 As Label
+    Friend WithEvents txt_Formulacao As TextBox
+    Friend WithEvents Label24 As Label
+    Friend WithEvents txt_Ingredientes As TextBox
+    Friend WithEvents Label25 As Label
+    Friend WithEvents txt_Carencia As TextBox
+    Friend WithEvents Label21 As Label
+    Friend WithEvents txt_Area As TextBox
+    Friend WithEvents Label19 As Label
+    Friend WithEvents txt_Fitoxidade As TextBox
+    Friend WithEvents Label20 As Label
+    Friend WithEvents txt_Equipamento As TextBox
+    Friend WithEvents Label15 As Label
+    Friend WithEvents txt_Epoca As TextBox
+    Friend WithEvents Label16 As Label
+    Friend WithEvents txt_DescDosagem As TextBox
+    Friend WithEvents Label17 As Label
+End Class

@@ -1,0 +1,55 @@
+Partial Class frm_Materiais_Agrotoxicos_Cultura
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents bar_Menu As Global.System.Windows.Forms.ToolStrip
+    Friend WithEvents btn_Novo As Global.System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Editar As Global.System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Excluir As Global.System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador1 As Global.System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Pesquisar As Global.System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Imprimir As Global.System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador2 As Global.System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Salvar As Global.System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Cancelar As Global.System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador3 As Global.System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Ajuda As Global.System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Informacao As Global.System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador4 As Global.System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Sair As Global.System.Windows.Forms.ToolStripButton
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Material As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents ed_Item As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents ed_TotalQuantidade As System.Windows.Forms.TextBox
+    Friend WithEvents ed_Material As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_ID As System.Windows.Forms.Label
+    Friend WithEvents ed_Usuario As System.Windows.Forms.TextBox
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
+    Friend WithEvents st_Status As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents Loading As MRG.Controls.UI.LoadingCircleToolStripMenuItem
+    Friend WithEvents dgv_Detalhamento As System.Windows.Forms.DataGridView
+    Friend WithEvents Label50 As System.Windows.Forms.Label
+    Friend WithEvents txt_Orientacoes_Manejo As System.Windows.Forms.TextBox
+    Friend WithEvents txt_Cultura As System.Windows.Forms.TextBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents txt_NrDosagem As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents txt_Carencia As System.Windows.Forms.TextBox
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents txt_Fitoxidade As System.Windows.Forms.TextBox
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents txt_Epoca As System.Windows.Forms.TextBox
+    Friend WithEvents txt_Area As System.Windows.Forms.TextBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents txt_DescDosagem As System.Windows.Forms.TextBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents txt_Equipamento As System.Windows.Forms.TextBox
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+End Class

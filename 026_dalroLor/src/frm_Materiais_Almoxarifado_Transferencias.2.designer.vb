@@ -1,0 +1,56 @@
+Partial Class frm_Materiais_Almoxarifado_Transferencias
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents bar_Menu As System.Windows.Forms.ToolStrip
+    Friend WithEvents btn_Novo As Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Editar As Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Excluir As Windows.Forms.ToolStripButton
+    Friend WithEvents separador1 As Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Pesquisar As Windows.Forms.ToolStripButton
+    Friend WithEvents separador2 As Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Salvar As Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Cancelar As Windows.Forms.ToolStripButton
+    Friend WithEvents separador3 As Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Ajuda As Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Informacao As Windows.Forms.ToolStripButton
+    Friend WithEvents separador4 As Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Sair As Windows.Forms.ToolStripButton
+    Friend WithEvents Label2 As Windows.Forms.Label
+    Friend WithEvents txt_OBS As Windows.Forms.TextBox
+    Friend WithEvents ImprimirRomaneioToolStripMenuItem As Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lbl_Cod As Windows.Forms.Label
+    Friend WithEvents Label1 As Windows.Forms.Label
+    Friend WithEvents btn_Historico_Alteracoes As Windows.Forms.ToolStripButton
+    Friend WithEvents txt_Codigo As Windows.Forms.TextBox
+    Friend WithEvents ToolStripSeparator2 As Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator3 As Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Copiar As Windows.Forms.ToolStripButton
+    Friend WithEvents lbl_Status As Windows.Forms.Label
+    Friend WithEvents Label24 As Windows.Forms.Label
+    Friend WithEvents ed_Status As Windows.Forms.TextBox
+    Friend WithEvents lbl_Filial As Windows.Forms.Label
+    Friend WithEvents Label8 As Windows.Forms.Label
+    Friend WithEvents ed_Filial As Windows.Forms.TextBox
+    Friend WithEvents btn_Imprimir As Windows.Forms.ToolStripButton
+    Friend WithEvents btn_CancelaOP As Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Numero_Serie As Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Finalizar As Windows.Forms.ToolStripButton
+    Friend WithEvents Label33 As Windows.Forms.Label
+    Friend WithEvents pnl_Principal As Windows.Forms.Panel
+    Friend WithEvents stb_Usuarios As Windows.Forms.StatusStrip
+    Friend WithEvents ed_DtCadastro As Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_DtCadastro As Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Cadastro As Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_Usuario As Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_DtAtualizacao As Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_DtAtualizacao As Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Atualizou As Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_UsuarioAt As Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ToolStripStatusLabel1 As Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_Usuarios_Autorizacoes As Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents dgv_Detalhamento As Windows.Forms.DataGridView
+    Friend WithEvents GroupBox1 As Windows.Forms.GroupBox
+    Friend WithEvents Label27 As Windows.Forms.Label
+    Friend WithEvents ed_NrItens As Windows.Forms.TextBox
+    Friend WithEvents txt_DtTransferencia As Windows.Forms.TextBox
+End Class

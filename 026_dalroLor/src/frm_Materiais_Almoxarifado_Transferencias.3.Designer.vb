@@ -1,0 +1,51 @@
+Partial Class frm_Materiais_Almoxarifado_Transferencias
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label14 As Label
+    Friend WithEvents btn_Importar_Contagem As ToolStripDropDownButton
+    Friend WithEvents btn_LocalizarArquivo As ToolStripMenuItem
+    Friend WithEvents btn_ExemploLayout As ToolStripMenuItem
+    Friend WithEvents btn_ImportarDocumentos As ToolStripButton
+    Friend WithEvents pnl_Item As Panel
+    Friend WithEvents ed_Item As TextBox
+    Friend WithEvents lbl_ID As Label
+    Friend WithEvents Label3 As Label
+    Friend WithEvents pnl_AlmoxSaida As Panel
+    Friend WithEvents txt_Almoxarifado_Saida As TextBox
+    Friend WithEvents lab_Almoxarifado_Saida As Label
+    Friend WithEvents lbl_Almoxarifado_Saida As Label
+    Friend WithEvents btn_Almoxarifado_Saida As Button
+    Friend WithEvents pnl_AlmoxEntrada As Panel
+    Friend WithEvents txt_Almoxarifado_Entrada As TextBox
+    Friend WithEvents Label6 As Label
+    Friend WithEvents lbl_Almoxarifado_Entrada As Label
+    Friend WithEvents btn_Almoxarifado_Entrada As Button
+    Friend WithEvents pnl_TipoAcesso As Panel
+    Friend WithEvents lbl_Tipo_Acesso As Label
+    Friend WithEvents txt_Tipo_Acesso As TextBox
+    Friend WithEvents Label5 As Label
+    Friend WithEvents btn_Tipo_Acesso As Button
+    Friend WithEvents pnl_Finalidade As Panel
+    Friend WithEvents lbl_Finalidade_Saida As Label
+    Friend WithEvents Label34 As Label
+    Friend WithEvents txt_Finalidade_Saida As TextBox
+    Friend WithEvents btn_Finalidade_Saida As Button
+    Friend WithEvents pnl_ProtocoloIsp As Panel
+    Friend WithEvents txt_Protocolo_ISP As TextBox
+    Friend WithEvents Label36 As Label
+    Friend WithEvents pnl_Tecnico As Panel
+    Friend WithEvents lbl_Tecnico As Label
+    Friend WithEvents txt_Tecnico As TextBox
+    Friend WithEvents Label38 As Label
+    Friend WithEvents btn_Tecnico As Button
+    Friend WithEvents pnl_Produto As Panel
+    Friend WithEvents txt_Produto As TextBox
+    Friend WithEvents lbl_Produto As Label
+    Friend WithEvents btn_Produto As Button
+    Friend WithEvents Label7 As Label
+    Friend WithEvents pnl_Quantidade As Panel
+    Friend WithEvents lbl_Unidade As Label
+    Friend WithEvents txt_NrQuantidade As TextBox
+    Friend WithEvents Label4 As Label
+    Friend WithEvents lay_Lote As Panel
+End Class

@@ -1,0 +1,53 @@
+Partial Class frm_Materiais_Atualiza_Estoque_Minimo_Filial
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents bar_Menu As ToolStrip
+    Friend WithEvents btn_Pesquisar As ToolStripButton
+    Friend WithEvents separador1 As ToolStripSeparator
+    Friend WithEvents btn_Imprimir As ToolStripButton
+    Friend WithEvents separador2 As ToolStripSeparator
+    Friend WithEvents btn_Executar As ToolStripButton
+    Friend WithEvents btn_Ajuda As ToolStripButton
+    Friend WithEvents btn_Informacao As ToolStripButton
+    Friend WithEvents separador4 As ToolStripSeparator
+    Friend WithEvents btn_Sair As ToolStripButton
+    Friend WithEvents GroupBox2 As GroupBox
+    Friend WithEvents Loading As MRG.Controls.UI.LoadingCircleToolStripMenuItem
+    Friend WithEvents StatusStrip1 As StatusStrip
+    Friend WithEvents st_Status As ToolStripStatusLabel
+    Friend WithEvents stb_Usuarios As StatusStrip
+    Friend WithEvents ed_DtCadastro As ToolStripStatusLabel
+    Friend WithEvents lbl_DtCadastro As ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Cadastro As ToolStripStatusLabel
+    Friend WithEvents lbl_Usuario As ToolStripStatusLabel
+    Friend WithEvents ed_DtAtualizacao As ToolStripStatusLabel
+    Friend WithEvents lbl_DtAtualizacao As ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Atualizou As ToolStripStatusLabel
+    Friend WithEvents lbl_UsuarioAt As ToolStripStatusLabel
+    Friend WithEvents txt_Filial As TextBox
+    Friend WithEvents Label2 As Label
+    Friend WithEvents btn_Filial As Button
+    Friend WithEvents lbl_Filial As Label
+    Friend WithEvents btn_Produto As Button
+    Friend WithEvents txt_Produto As TextBox
+    Friend WithEvents lbl_Produto As Label
+    Friend WithEvents lab_Produto As Label
+    Friend WithEvents Label15 As Label
+    Friend WithEvents txt_DtEmissao_Inicio As TextBox
+    Friend WithEvents Label1 As Label
+    Friend WithEvents txt_DtEmissao_Fim As TextBox
+    Friend WithEvents txt_SubGrupo As TextBox
+    Friend WithEvents lbl_SubGrupo As Label
+    Friend WithEvents btn_SubGrupo As Button
+    Friend WithEvents lab_SubGrupo As Label
+    Friend WithEvents txt_Grupo As TextBox
+    Friend WithEvents lbl_Grupo As Label
+    Friend WithEvents btn_Grupo As Button
+    Friend WithEvents lab_Grupo As Label
+    Friend WithEvents txt_Marca As TextBox
+    Friend WithEvents lab_Marca As Label
+    Friend WithEvents btn_Marca As Button
+    Friend WithEvents lbl_Marca As Label
+    Friend WithEvents dgv_Detalhamento As DataGridView
+    Friend WithEvents gb_Dados_Gerar As GroupBox
+End Class

@@ -1,0 +1,50 @@
+Partial Class frm_Materiais_Conferencia_Estoque
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents bar_Menu As System.Windows.Forms.ToolStrip
+    Friend WithEvents btn_Pesquisar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Ajuda As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Informacao As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Sair As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Executar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents pnl_Filtros As System.Windows.Forms.Panel
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Limpar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents txt_Produto As System.Windows.Forms.TextBox
+    Friend WithEvents ed_Empresa As System.Windows.Forms.TextBox
+    Friend WithEvents lab_Empresa As System.Windows.Forms.Label
+    Friend WithEvents btn_Empresa As System.Windows.Forms.Button
+    Friend WithEvents lbl_Empresa As System.Windows.Forms.Label
+    Friend WithEvents ed_Filial As System.Windows.Forms.TextBox
+    Friend WithEvents lab_Filial As System.Windows.Forms.Label
+    Friend WithEvents btn_Filial As System.Windows.Forms.Button
+    Friend WithEvents lbl_Filial As System.Windows.Forms.Label
+    Friend WithEvents txt_SubGrupo As System.Windows.Forms.TextBox
+    Friend WithEvents lab_SubGrupo As System.Windows.Forms.Label
+    Friend WithEvents btn_SubGrupo As System.Windows.Forms.Button
+    Friend WithEvents lbl_SubGrupo As System.Windows.Forms.Label
+    Friend WithEvents txt_Grupo As System.Windows.Forms.TextBox
+    Friend WithEvents lab_Grupo As System.Windows.Forms.Label
+    Friend WithEvents btn_Grupo As System.Windows.Forms.Button
+    Friend WithEvents lbl_Grupo As System.Windows.Forms.Label
+    Friend WithEvents lab_Produto As System.Windows.Forms.Label
+    Friend WithEvents btn_Produto As System.Windows.Forms.Button
+    Friend WithEvents lbl_Produto As System.Windows.Forms.Label
+    Friend WithEvents lbl_Marca As System.Windows.Forms.Label
+    Friend WithEvents btn_Marca As System.Windows.Forms.Button
+    Friend WithEvents lab_Marca As System.Windows.Forms.Label
+    Friend WithEvents txt_Marca As System.Windows.Forms.TextBox
+    Friend WithEvents lab_VlInventario As System.Windows.Forms.Label
+    Friend WithEvents cmb_VlInventario As System.Windows.Forms.ComboBox
+    Friend WithEvents lab_DtInicial As System.Windows.Forms.Label
+    Friend WithEvents txt_DtInicial As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Localizar_Arquivo As ToolStripButton
+    Friend WithEvents btn_Imprimir As ToolStripButton
+    Friend WithEvents Label1 As Label
+    Friend WithEvents cmb_Estoque_Negativo As ComboBox
+    Friend WithEvents pnl_Inconsistencias As Panel
+    Friend WithEvents dgv_Pesquisa As DataGridView
+    Friend WithEvents tv_Inconsistencias As TreeView
+End Class

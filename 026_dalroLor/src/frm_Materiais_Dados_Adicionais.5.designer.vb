@@ -1,0 +1,57 @@
+Partial Class frm_Materiais_Dados_Adicionais
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txt_NrPeso_Seis As System.Windows.Forms.TextBox
+    Friend WithEvents txt_DtValidade As System.Windows.Forms.TextBox
+    Friend WithEvents Label95 As System.Windows.Forms.Label
+    Friend WithEvents txt_NrQuantidade_Quatorze As System.Windows.Forms.TextBox
+    Friend WithEvents Label58 As System.Windows.Forms.Label
+    Friend WithEvents txt_NrPeso_Quatorze As System.Windows.Forms.TextBox
+    Friend WithEvents Label59 As System.Windows.Forms.Label
+    Friend WithEvents txt_NrQuantidade_Treze As System.Windows.Forms.TextBox
+    Friend WithEvents Label56 As System.Windows.Forms.Label
+    Friend WithEvents txt_NrPeso_Treze As System.Windows.Forms.TextBox
+    Friend WithEvents Label57 As System.Windows.Forms.Label
+    Friend WithEvents txt_NrQuantidade_Doze As System.Windows.Forms.TextBox
+    Friend WithEvents Label54 As System.Windows.Forms.Label
+    Friend WithEvents txt_NrPeso_Doze As System.Windows.Forms.TextBox
+    Friend WithEvents Label55 As System.Windows.Forms.Label
+    Friend WithEvents txt_NrQuantidade_Onze As System.Windows.Forms.TextBox
+    Friend WithEvents Label52 As System.Windows.Forms.Label
+    Friend WithEvents txt_NrPeso_Onze As System.Windows.Forms.TextBox
+    Friend WithEvents Label53 As System.Windows.Forms.Label
+    Friend WithEvents Label51 As System.Windows.Forms.Label
+    Friend WithEvents txt_descricao_quatorze As System.Windows.Forms.TextBox
+    Friend WithEvents Label49 As System.Windows.Forms.Label
+    Friend WithEvents txt_descricao_treze As System.Windows.Forms.TextBox
+    Friend WithEvents Label48 As System.Windows.Forms.Label
+    Friend WithEvents txt_descricao_doze As System.Windows.Forms.TextBox
+    Friend WithEvents Label47 As System.Windows.Forms.Label
+    Friend WithEvents txt_descricao_onze As System.Windows.Forms.TextBox
+    Friend WithEvents txt_diasValidade As System.Windows.Forms.TextBox
+    Friend WithEvents Label60 As System.Windows.Forms.Label
+    Friend WithEvents txt_ObsPeso_Quatorze As System.Windows.Forms.TextBox
+    Friend WithEvents Label61 As System.Windows.Forms.Label
+    Friend WithEvents txt_ObsPeso_Treze As System.Windows.Forms.TextBox
+    Friend WithEvents Label62 As System.Windows.Forms.Label
+    Friend WithEvents txt_ObsPeso_Doze As System.Windows.Forms.TextBox
+    Friend WithEvents Label63 As System.Windows.Forms.Label
+    Friend WithEvents txt_ObsPeso_Onze As System.Windows.Forms.TextBox
+    Friend WithEvents Label64 As System.Windows.Forms.Label
+    Friend WithEvents txt_ObsPeso_Seis As System.Windows.Forms.TextBox
+    Friend WithEvents txt_ObsPeso_Cinco As System.Windows.Forms.TextBox
+    Friend WithEvents txt_ObsPeso_Dois As System.Windows.Forms.TextBox
+    Friend WithEvents Label65 As System.Windows.Forms.Label
+    Friend WithEvents txt_ObsPeso_Quatro As System.Windows.Forms.TextBox
+    Friend WithEvents Label66 As System.Windows.Forms.Label
+    Friend WithEvents txt_ObsPeso_Tres As System.Windows.Forms.TextBox
+    Friend WithEvents Label67 As System.Windows.Forms.Label
+    Friend WithEvents Label68 As System.Windows.Forms.Label
+    Friend WithEvents txt_ObsPeso_Um As System.Windows.Forms.TextBox
+    Friend WithEvents Label69 As System.Windows.Forms.Label
+    Friend WithEvents txt_ObsPeso_Dez As System.Windows.Forms.TextBox
+    Friend WithEvents txt_ObsPeso_Sete As System.Windows.Forms.TextBox
+    Friend WithEvents Label70 As System.Windows.Forms.Label
+    Friend WithEvents txt_ObsPeso_Nove As System.Windows.Forms.TextBox
+    Friend WithEvents Label71 As System.Windows.Forms.Label
+End Class

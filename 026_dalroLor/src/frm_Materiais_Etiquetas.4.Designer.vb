@@ -1,0 +1,56 @@
+Partial Class frm_Materiais_Etiquetas
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txt_DtInicio As TextBox
+    Friend WithEvents txt_Produto As TextBox
+    Friend WithEvents btn_Marca As Button
+    Friend WithEvents pnl_Pedido As Panel
+    Friend WithEvents DS_MATERIAL As DataGridViewTextBoxColumn
+    Friend WithEvents pnl_SubGrupo As Panel
+    Friend WithEvents CD_MATERIAL As DataGridViewTextBoxColumn
+    Friend WithEvents dgv_Pesquisa As DataGridView
+    Friend WithEvents CD_CODBARRA As DataGridViewTextBoxColumn
+    Friend WithEvents VL_VENDA As DataGridViewTextBoxColumn
+    Friend WithEvents NR_QUANTIDADE As DataGridViewTextBoxColumn
+    Friend WithEvents X_IMPRIMIR As DataGridViewCheckBoxColumn
+    Friend WithEvents panel_Grid As Panel
+    Friend WithEvents panel_Dados As Panel
+    Friend WithEvents pnl_NF_Outras As Panel
+    Friend WithEvents pnl_NF_Venda As Panel
+    Friend WithEvents pnl_NF_Entrada As Panel
+    Friend WithEvents pnl_Classificacao As Panel
+    Friend WithEvents pnl_Marca As Panel
+    Friend WithEvents pnl_Grupo As Panel
+    Friend WithEvents pnl_Produto As Panel
+    Friend WithEvents pnl_Nr_Etiquetas_Branco As Panel
+    Friend WithEvents pnl_Alterados As Panel
+    Friend WithEvents pnl_Codigo_Inteligente As Panel
+    Friend WithEvents pnl_Codigo_Identificacao As Panel
+    Friend WithEvents pnl_Codigo_Barras As Panel
+    Friend WithEvents pnl_Codigo_Produto As Panel
+    Friend WithEvents btn_Info_Layout_Coletor As ToolStripMenuItem
+    Friend WithEvents btn_Localizar_Coletor As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents btn_ExemploLayout As ToolStripMenuItem
+    Friend WithEvents btn_LocalizarArquivo As ToolStripMenuItem
+    Friend WithEvents btn_Importar_Produto As ToolStripDropDownButton
+    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
+    Friend WithEvents bar_Menu As ToolStrip
+    Friend WithEvents btn_Pesquisar As ToolStripButton
+    Friend WithEvents btn_Executar As ToolStripButton
+    Friend WithEvents separador2 As ToolStripSeparator
+    Friend WithEvents btn_Ajuda As ToolStripButton
+    Friend WithEvents btn_Informacao As ToolStripButton
+    Friend WithEvents separador4 As ToolStripSeparator
+    Friend WithEvents btn_Sair As ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+    Friend WithEvents btn_Nenhum As ToolStripButton
+    Friend WithEvents btn_Todos As ToolStripButton
+    Friend WithEvents btn_Limpar As ToolStripButton
+    Friend WithEvents btn_Detalhamento As ToolStripDropDownButton
+    Friend WithEvents btn_Estoque_Disponivel As ToolStripMenuItem
+    Friend WithEvents txt_Localizacao_Estoque_Cadastro As TextBox
+    Friend WithEvents lbl_Localizacao_Estoque_Cadastro As Label
+    Friend WithEvents btn_Localizacao_Estoque_Cadastro As Button
+    Friend WithEvents lab_Localizacao_Estoque_Cadastro As Label
+End Class

@@ -1,0 +1,56 @@
+Partial Class frm_Materiais_Manutencao
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txt_Nome_Produto As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents txt_Fornecedor As System.Windows.Forms.TextBox
+    Friend WithEvents Label68 As System.Windows.Forms.Label
+    Friend WithEvents btn_Fornecedor As System.Windows.Forms.Button
+    Friend WithEvents lbl_Fornecedor As System.Windows.Forms.Label
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Importar_Arquivo As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents btn_LocalizarArquivo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_ExemploLayout As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_AtualizarParaOPreco As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_CME_DUF As System.Windows.Forms.Button
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents lbl_CME_DUF As System.Windows.Forms.Label
+    Friend WithEvents txt_CME_DUF As System.Windows.Forms.TextBox
+    Friend WithEvents cmb_Ativo As System.Windows.Forms.ComboBox
+    Friend WithEvents Label124 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Origem As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_Tipo_Item As System.Windows.Forms.Label
+    Friend WithEvents btn_TipoItem As System.Windows.Forms.Button
+    Friend WithEvents txt_TipoItem As System.Windows.Forms.TextBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents pnlDataAlteracao As System.Windows.Forms.Panel
+    Friend WithEvents txtDataAlteracao As System.Windows.Forms.TextBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents X_ATUALIZAR As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents CD_MATERIAL As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_MATERIAL As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_UNIDADE As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_NCM As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_CODBARRA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_IDENTIFICACAO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_GRADE_TRIBUTARIA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_ORIGEM As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_MARCA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_LUCRO_ESTIMADO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_LUCRO_MINIMO_ESTIMADO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_CUSTO_GERENCIAL As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_CUSTO_FINAL As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_CUSTO_REPOSICAO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_CUSTO_MEDIO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_MARGEM_SITUACAO_TRIBUTARIA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_VENDA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_VENDA_DOIS As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents PR_MARGEM_SEM_CUSTO_FINAL As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents PR_MARGEM_SEM_CUSTO_MEDIO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DT_ULTIMA_COMPRA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_GENERO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_SITTRIBUTARIA_ECF As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents AL_ICMS_DENTRO_UF As System.Windows.Forms.DataGridViewTextBoxColumn
+End Class

@@ -1,0 +1,751 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
+Partial Class frm_Materiais_Metas
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()>
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frm_Materiais_Metas))
+        Dim DataGridViewCellStyle1 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle2 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle3 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle4 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle5 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle6 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle7 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle8 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle9 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle10 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle11 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle12 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle13 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle14 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Me.bar_Menu = New System.Windows.Forms.ToolStrip()
+        Me.btn_Novo = New System.Windows.Forms.ToolStripButton()
+        Me.btn_Editar = New System.Windows.Forms.ToolStripButton()
+        Me.separador1 = New System.Windows.Forms.ToolStripSeparator()
+        Me.btn_Imprimir = New System.Windows.Forms.ToolStripButton()
+        Me.separador2 = New System.Windows.Forms.ToolStripSeparator()
+        Me.btn_Salvar = New System.Windows.Forms.ToolStripButton()
+        Me.btn_Cancelar = New System.Windows.Forms.ToolStripButton()
+        Me.separador3 = New System.Windows.Forms.ToolStripSeparator()
+        Me.btn_Ajuda = New System.Windows.Forms.ToolStripButton()
+        Me.btn_Informacao = New System.Windows.Forms.ToolStripButton()
+        Me.separador4 = New System.Windows.Forms.ToolStripSeparator()
+        Me.btn_Sair = New System.Windows.Forms.ToolStripButton()
+        Me.Loading = New MRG.Controls.UI.LoadingCircleToolStripMenuItem()
+        Me.btn_Historico_Alteracoes = New System.Windows.Forms.ToolStripButton()
+        Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
+        Me.btn_Comissoes = New System.Windows.Forms.ToolStripButton()
+        Me.StatusStrip1 = New System.Windows.Forms.StatusStrip()
+        Me.st_Status = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox()
+        Me.stb_Usuarios = New System.Windows.Forms.StatusStrip()
+        Me.ed_DtCadastro = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.lbl_DtCadastro = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.ed_Usuario_Cadastro = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.lbl_Usuario = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.ed_DtAtualizacao = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.lbl_DtAtualizacao = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.ed_Usuario_Atualizou = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.lbl_UsuarioAt = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.btn_Adicionar_Intervalo = New System.Windows.Forms.Button()
+        Me.txt_NrAno = New System.Windows.Forms.TextBox()
+        Me.pnl_Adicianor = New System.Windows.Forms.Panel()
+        Me.ed_Filial = New System.Windows.Forms.TextBox()
+        Me.lbl_Filial = New System.Windows.Forms.Label()
+        Me.txt_Material = New System.Windows.Forms.TextBox()
+        Me.btn_Material = New System.Windows.Forms.Button()
+        Me.lbl_Material = New System.Windows.Forms.Label()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.dgv_Detalhamento = New System.Windows.Forms.DataGridView()
+        Me.CD_META = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.NR_ANO = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.CD_MATERIAL = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.DS_MATERIAL = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.VL_JANEIRO = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.VL_FEVEREIRO = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.VL_MARCO = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.VL_ABRIL = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.VL_MAIO = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.VL_JUNHO = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.VL_JULHO = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.VL_AGOSTO = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.VL_SETEMBRO = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.VL_OUTUBRO = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.VL_NOVEMBRO = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.VL_DEZEMBRO = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.BTN_EXCLUIR_META = New System.Windows.Forms.DataGridViewButtonColumn()
+        Me.lkb_Filial = New System.Windows.Forms.LinkLabel()
+        Me.lkb_Produto = New System.Windows.Forms.LinkLabel()
+        Me.bar_Menu.SuspendLayout()
+        Me.StatusStrip1.SuspendLayout()
+        Me.GroupBox1.SuspendLayout()
+        Me.stb_Usuarios.SuspendLayout()
+        Me.pnl_Adicianor.SuspendLayout()
+        CType(Me.dgv_Detalhamento, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'bar_Menu
+        '
+        Me.bar_Menu.BackColor = System.Drawing.SystemColors.ButtonFace
+        Me.bar_Menu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.btn_Novo, Me.btn_Editar, Me.separador1, Me.btn_Imprimir, Me.separador2, Me.btn_Salvar, Me.btn_Cancelar, Me.separador3, Me.btn_Ajuda, Me.btn_Informacao, Me.separador4, Me.btn_Sair, Me.Loading, Me.btn_Historico_Alteracoes, Me.ToolStripSeparator1, Me.btn_Comissoes})
+        Me.bar_Menu.LayoutStyle = System.Windows.Forms.ToolStripLayoutStyle.HorizontalStackWithOverflow
+        Me.bar_Menu.Location = New System.Drawing.Point(0, 0)
+        Me.bar_Menu.Name = "bar_Menu"
+        Me.bar_Menu.RenderMode = System.Windows.Forms.ToolStripRenderMode.System
+        Me.bar_Menu.Size = New System.Drawing.Size(1261, 25)
+        Me.bar_Menu.TabIndex = 0
+        '
+        'btn_Novo
+        '
+        Me.btn_Novo.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.btn_Novo.Image = CType(resources.GetObject("btn_Novo.Image"), System.Drawing.Image)
+        Me.btn_Novo.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btn_Novo.Name = "btn_Novo"
+        Me.btn_Novo.Size = New System.Drawing.Size(23, 22)
+        '
+        'btn_Editar
+        '
+        Me.btn_Editar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.btn_Editar.Image = CType(resources.GetObject("btn_Editar.Image"), System.Drawing.Image)
+        Me.btn_Editar.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btn_Editar.Name = "btn_Editar"
+        Me.btn_Editar.Size = New System.Drawing.Size(23, 22)
+        '
+        'separador1
+        '
+        Me.separador1.Name = "separador1"
+        Me.separador1.Size = New System.Drawing.Size(6, 25)
+        '
+        'btn_Imprimir
+        '
+        Me.btn_Imprimir.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.btn_Imprimir.Image = CType(resources.GetObject("btn_Imprimir.Image"), System.Drawing.Image)
+        Me.btn_Imprimir.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btn_Imprimir.Name = "btn_Imprimir"
+        Me.btn_Imprimir.Size = New System.Drawing.Size(23, 22)
+        '
+        'separador2
+        '
+        Me.separador2.Name = "separador2"
+        Me.separador2.Size = New System.Drawing.Size(6, 25)
+        '
+        'btn_Salvar
+        '
+        Me.btn_Salvar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.btn_Salvar.Image = CType(resources.GetObject("btn_Salvar.Image"), System.Drawing.Image)
+        Me.btn_Salvar.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btn_Salvar.Name = "btn_Salvar"
+        Me.btn_Salvar.Size = New System.Drawing.Size(23, 22)
+        '
+        'btn_Cancelar
+        '
+        Me.btn_Cancelar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.btn_Cancelar.Image = CType(resources.GetObject("btn_Cancelar.Image"), System.Drawing.Image)
+        Me.btn_Cancelar.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btn_Cancelar.Name = "btn_Cancelar"
+        Me.btn_Cancelar.Size = New System.Drawing.Size(23, 22)
+        '
+        'separador3
+        '
+        Me.separador3.Name = "separador3"
+        Me.separador3.Size = New System.Drawing.Size(6, 25)
+        '
+        'btn_Ajuda
+        '
+        Me.btn_Ajuda.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.btn_Ajuda.Image = CType(resources.GetObject("btn_Ajuda.Image"), System.Drawing.Image)
+        Me.btn_Ajuda.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btn_Ajuda.Name = "btn_Ajuda"
+        Me.btn_Ajuda.Size = New System.Drawing.Size(23, 22)
+        '
+        'btn_Informacao
+        '
+        Me.btn_Informacao.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.btn_Informacao.Image = CType(resources.GetObject("btn_Informacao.Image"), System.Drawing.Image)
+        Me.btn_Informacao.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btn_Informacao.Name = "btn_Informacao"
+        Me.btn_Informacao.Size = New System.Drawing.Size(23, 22)
+        Me.btn_Informacao.Text = "ToolStripButton4"
+        '
+        'separador4
+        '
+        Me.separador4.Name = "separador4"
+        Me.separador4.Size = New System.Drawing.Size(6, 25)
+        '
+        'btn_Sair
+        '
+        Me.btn_Sair.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.btn_Sair.Image = CType(resources.GetObject("btn_Sair.Image"), System.Drawing.Image)
+        Me.btn_Sair.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btn_Sair.Name = "btn_Sair"
+        Me.btn_Sair.Size = New System.Drawing.Size(23, 22)
+        '
+        'Loading
+        '
+        Me.Loading.Alignment = System.Windows.Forms.ToolStripItemAlignment.Right
+        Me.Loading.LoadingCircleControl.AccessibleName = "Loading"
+        Me.Loading.LoadingCircleControl.Active = False
+        Me.Loading.LoadingCircleControl.Color = System.Drawing.SystemColors.GradientInactiveCaption
+        Me.Loading.LoadingCircleControl.InnerCircleRadius = 8
+        Me.Loading.LoadingCircleControl.Location = New System.Drawing.Point(0, 0)
+        Me.Loading.LoadingCircleControl.Name = "Loading"
+        Me.Loading.LoadingCircleControl.NumberSpoke = 24
+        Me.Loading.LoadingCircleControl.OuterCircleRadius = 9
+        Me.Loading.LoadingCircleControl.RotationSpeed = 100
+        Me.Loading.LoadingCircleControl.Size = New System.Drawing.Size(26, 22)
+        Me.Loading.LoadingCircleControl.SpokeThickness = 4
+        Me.Loading.LoadingCircleControl.StylePreset = MRG.Controls.UI.LoadingCircle.StylePresets.IE7
+        Me.Loading.LoadingCircleControl.TabIndex = 1
+        Me.Loading.LoadingCircleControl.Text = "Aguarde Carregando..."
+        Me.Loading.LoadingCircleControl.Visible = False
+        Me.Loading.Name = "Loading"
+        Me.Loading.Size = New System.Drawing.Size(26, 22)
+        Me.Loading.Text = "Aguarde Carregando..."
+        Me.Loading.Visible = False
+        '
+        'btn_Historico_Alteracoes
+        '
+        Me.btn_Historico_Alteracoes.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.btn_Historico_Alteracoes.Image = CType(resources.GetObject("btn_Historico_Alteracoes.Image"), System.Drawing.Image)
+        Me.btn_Historico_Alteracoes.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btn_Historico_Alteracoes.Name = "btn_Historico_Alteracoes"
+        Me.btn_Historico_Alteracoes.Size = New System.Drawing.Size(23, 22)
+        Me.btn_Historico_Alteracoes.ToolTipText = "Log / Histórico de Alterações"
+        '
+        'ToolStripSeparator1
+        '
+        Me.ToolStripSeparator1.Name = "ToolStripSeparator1"
+        Me.ToolStripSeparator1.Size = New System.Drawing.Size(6, 25)
+        '
+        'btn_Comissoes
+        '
+        Me.btn_Comissoes.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.btn_Comissoes.Image = CType(resources.GetObject("btn_Comissoes.Image"), System.Drawing.Image)
+        Me.btn_Comissoes.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btn_Comissoes.Name = "btn_Comissoes"
+        Me.btn_Comissoes.Size = New System.Drawing.Size(23, 22)
+        Me.btn_Comissoes.ToolTipText = "Definir Comissão"
+        '
+        'StatusStrip1
+        '
+        Me.StatusStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.st_Status})
+        Me.StatusStrip1.Location = New System.Drawing.Point(0, 475)
+        Me.StatusStrip1.Name = "StatusStrip1"
+        Me.StatusStrip1.Size = New System.Drawing.Size(1261, 22)
+        Me.StatusStrip1.TabIndex = 4
+        Me.StatusStrip1.Text = "StatusStrip1"
+        '
+        'st_Status
+        '
+        Me.st_Status.AutoSize = False
+        Me.st_Status.Name = "st_Status"
+        Me.st_Status.Size = New System.Drawing.Size(500, 17)
+        Me.st_Status.Text = "Status"
+        Me.st_Status.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.Controls.Add(Me.stb_Usuarios)
+        Me.GroupBox1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.GroupBox1.Location = New System.Drawing.Point(0, 25)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Size = New System.Drawing.Size(1261, 46)
+        Me.GroupBox1.TabIndex = 1
+        Me.GroupBox1.TabStop = False
+        Me.GroupBox1.Text = "Dados do Lançamento"
+        '
+        'stb_Usuarios
+        '
+        Me.stb_Usuarios.Dock = System.Windows.Forms.DockStyle.Top
+        Me.stb_Usuarios.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ed_DtCadastro, Me.lbl_DtCadastro, Me.ed_Usuario_Cadastro, Me.lbl_Usuario, Me.ed_DtAtualizacao, Me.lbl_DtAtualizacao, Me.ed_Usuario_Atualizou, Me.lbl_UsuarioAt})
+        Me.stb_Usuarios.Location = New System.Drawing.Point(3, 17)
+        Me.stb_Usuarios.Name = "stb_Usuarios"
+        Me.stb_Usuarios.Size = New System.Drawing.Size(1255, 22)
+        Me.stb_Usuarios.TabIndex = 0
+        Me.stb_Usuarios.Text = "StatusStrip1"
+        '
+        'ed_DtCadastro
+        '
+        Me.ed_DtCadastro.Name = "ed_DtCadastro"
+        Me.ed_DtCadastro.Size = New System.Drawing.Size(93, 17)
+        Me.ed_DtCadastro.Text = "Cadastrado em: "
+        '
+        'lbl_DtCadastro
+        '
+        Me.lbl_DtCadastro.BorderSides = System.Windows.Forms.ToolStripStatusLabelBorderSides.Right
+        Me.lbl_DtCadastro.BorderStyle = System.Windows.Forms.Border3DStyle.Adjust
+        Me.lbl_DtCadastro.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl_DtCadastro.Name = "lbl_DtCadastro"
+        Me.lbl_DtCadastro.Size = New System.Drawing.Size(130, 17)
+        Me.lbl_DtCadastro.Text = "99/99/9999 00:00:00"
+        Me.lbl_DtCadastro.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'ed_Usuario_Cadastro
+        '
+        Me.ed_Usuario_Cadastro.Name = "ed_Usuario_Cadastro"
+        Me.ed_Usuario_Cadastro.Size = New System.Drawing.Size(31, 17)
+        Me.ed_Usuario_Cadastro.Text = " por "
+        '
+        'lbl_Usuario
+        '
+        Me.lbl_Usuario.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl_Usuario.Name = "lbl_Usuario"
+        Me.lbl_Usuario.Size = New System.Drawing.Size(111, 17)
+        Me.lbl_Usuario.Text = "Usuário Cadastrou"
+        '
+        'ed_DtAtualizacao
+        '
+        Me.ed_DtAtualizacao.Name = "ed_DtAtualizacao"
+        Me.ed_DtAtualizacao.Size = New System.Drawing.Size(92, 17)
+        Me.ed_DtAtualizacao.Text = " Atualizado em: "
+        '
+        'lbl_DtAtualizacao
+        '
+        Me.lbl_DtAtualizacao.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl_DtAtualizacao.Name = "lbl_DtAtualizacao"
+        Me.lbl_DtAtualizacao.Size = New System.Drawing.Size(140, 17)
+        Me.lbl_DtAtualizacao.Text = "99/99/9999 00:00:0000"
+        '
+        'ed_Usuario_Atualizou
+        '
+        Me.ed_Usuario_Atualizou.Name = "ed_Usuario_Atualizou"
+        Me.ed_Usuario_Atualizou.Size = New System.Drawing.Size(31, 17)
+        Me.ed_Usuario_Atualizou.Text = " por "
+        '
+        'lbl_UsuarioAt
+        '
+        Me.lbl_UsuarioAt.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl_UsuarioAt.Name = "lbl_UsuarioAt"
+        Me.lbl_UsuarioAt.Size = New System.Drawing.Size(106, 17)
+        Me.lbl_UsuarioAt.Text = "Usuário Atualizou"
+        '
+        'btn_Adicionar_Intervalo
+        '
+        Me.btn_Adicionar_Intervalo.Location = New System.Drawing.Point(83, 80)
+        Me.btn_Adicionar_Intervalo.Name = "btn_Adicionar_Intervalo"
+        Me.btn_Adicionar_Intervalo.Size = New System.Drawing.Size(75, 23)
+        Me.btn_Adicionar_Intervalo.TabIndex = 5
+        Me.btn_Adicionar_Intervalo.Text = "Adicionar"
+        Me.btn_Adicionar_Intervalo.UseVisualStyleBackColor = True
+        '
+        'txt_NrAno
+        '
+        Me.txt_NrAno.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txt_NrAno.Location = New System.Drawing.Point(83, 8)
+        Me.txt_NrAno.MaxLength = 4
+        Me.txt_NrAno.Name = "txt_NrAno"
+        Me.txt_NrAno.Size = New System.Drawing.Size(60, 21)
+        Me.txt_NrAno.TabIndex = 0
+        Me.txt_NrAno.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'pnl_Adicianor
+        '
+        Me.pnl_Adicianor.Controls.Add(Me.lkb_Produto)
+        Me.pnl_Adicianor.Controls.Add(Me.lkb_Filial)
+        Me.pnl_Adicianor.Controls.Add(Me.ed_Filial)
+        Me.pnl_Adicianor.Controls.Add(Me.lbl_Filial)
+        Me.pnl_Adicianor.Controls.Add(Me.txt_Material)
+        Me.pnl_Adicianor.Controls.Add(Me.btn_Material)
+        Me.pnl_Adicianor.Controls.Add(Me.lbl_Material)
+        Me.pnl_Adicianor.Controls.Add(Me.Label2)
+        Me.pnl_Adicianor.Controls.Add(Me.btn_Adicionar_Intervalo)
+        Me.pnl_Adicianor.Controls.Add(Me.txt_NrAno)
+        Me.pnl_Adicianor.Dock = System.Windows.Forms.DockStyle.Top
+        Me.pnl_Adicianor.Location = New System.Drawing.Point(0, 71)
+        Me.pnl_Adicianor.Name = "pnl_Adicianor"
+        Me.pnl_Adicianor.Size = New System.Drawing.Size(1261, 109)
+        Me.pnl_Adicianor.TabIndex = 1
+        '
+        'ed_Filial
+        '
+        Me.ed_Filial.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ed_Filial.Location = New System.Drawing.Point(83, 32)
+        Me.ed_Filial.Name = "ed_Filial"
+        Me.ed_Filial.Size = New System.Drawing.Size(60, 21)
+        Me.ed_Filial.TabIndex = 1
+        Me.ed_Filial.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'lbl_Filial
+        '
+        Me.lbl_Filial.AutoSize = True
+        Me.lbl_Filial.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl_Filial.Location = New System.Drawing.Point(143, 36)
+        Me.lbl_Filial.Name = "lbl_Filial"
+        Me.lbl_Filial.Size = New System.Drawing.Size(43, 13)
+        Me.lbl_Filial.TabIndex = 251
+        Me.lbl_Filial.Text = "FILIAL"
+        '
+        'txt_Material
+        '
+        Me.txt_Material.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txt_Material.Location = New System.Drawing.Point(83, 56)
+        Me.txt_Material.MaxLength = 9
+        Me.txt_Material.Name = "txt_Material"
+        Me.txt_Material.Size = New System.Drawing.Size(60, 21)
+        Me.txt_Material.TabIndex = 3
+        Me.txt_Material.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'btn_Material
+        '
+        Me.btn_Material.Font = New System.Drawing.Font("Tahoma", 6.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btn_Material.Location = New System.Drawing.Point(143, 55)
+        Me.btn_Material.Name = "btn_Material"
+        Me.btn_Material.Size = New System.Drawing.Size(25, 23)
+        Me.btn_Material.TabIndex = 4
+        Me.btn_Material.Text = "..."
+        Me.btn_Material.TextAlign = System.Drawing.ContentAlignment.BottomCenter
+        Me.btn_Material.UseVisualStyleBackColor = True
+        '
+        'lbl_Material
+        '
+        Me.lbl_Material.AutoSize = True
+        Me.lbl_Material.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl_Material.Location = New System.Drawing.Point(170, 60)
+        Me.lbl_Material.Name = "lbl_Material"
+        Me.lbl_Material.Size = New System.Drawing.Size(61, 13)
+        Me.lbl_Material.TabIndex = 4
+        Me.lbl_Material.Text = "PRODUTO"
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label2.Location = New System.Drawing.Point(44, 12)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(29, 13)
+        Me.Label2.TabIndex = 221
+        Me.Label2.Text = "Ano"
+        '
+        'dgv_Detalhamento
+        '
+        Me.dgv_Detalhamento.AllowUserToAddRows = False
+        Me.dgv_Detalhamento.AllowUserToDeleteRows = False
+        Me.dgv_Detalhamento.AllowUserToOrderColumns = True
+        Me.dgv_Detalhamento.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.ColumnHeader
+        Me.dgv_Detalhamento.BackgroundColor = System.Drawing.Color.White
+        Me.dgv_Detalhamento.ColumnHeadersBorderStyle = System.Windows.Forms.DataGridViewHeaderBorderStyle.[Single]
+        Me.dgv_Detalhamento.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.CD_META, Me.NR_ANO, Me.CD_MATERIAL, Me.DS_MATERIAL, Me.VL_JANEIRO, Me.VL_FEVEREIRO, Me.VL_MARCO, Me.VL_ABRIL, Me.VL_MAIO, Me.VL_JUNHO, Me.VL_JULHO, Me.VL_AGOSTO, Me.VL_SETEMBRO, Me.VL_OUTUBRO, Me.VL_NOVEMBRO, Me.VL_DEZEMBRO, Me.BTN_EXCLUIR_META})
+        Me.dgv_Detalhamento.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.dgv_Detalhamento.Location = New System.Drawing.Point(0, 180)
+        Me.dgv_Detalhamento.Name = "dgv_Detalhamento"
+        Me.dgv_Detalhamento.RowHeadersBorderStyle = System.Windows.Forms.DataGridViewHeaderBorderStyle.[Single]
+        Me.dgv_Detalhamento.RowHeadersWidthSizeMode = System.Windows.Forms.DataGridViewRowHeadersWidthSizeMode.DisableResizing
+        DataGridViewCellStyle1.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.dgv_Detalhamento.RowsDefaultCellStyle = DataGridViewCellStyle1
+        Me.dgv_Detalhamento.RowTemplate.Height = 16
+        Me.dgv_Detalhamento.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.CellSelect
+        Me.dgv_Detalhamento.Size = New System.Drawing.Size(1261, 295)
+        Me.dgv_Detalhamento.TabIndex = 3
+        '
+        'CD_META
+        '
+        Me.CD_META.DataPropertyName = "CD_META"
+        Me.CD_META.HeaderText = "CD_META"
+        Me.CD_META.Name = "CD_META"
+        Me.CD_META.Visible = False
+        Me.CD_META.Width = 79
+        '
+        'NR_ANO
+        '
+        Me.NR_ANO.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.None
+        Me.NR_ANO.DataPropertyName = "NR_ANO"
+        DataGridViewCellStyle2.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter
+        DataGridViewCellStyle2.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
+        Me.NR_ANO.DefaultCellStyle = DataGridViewCellStyle2
+        Me.NR_ANO.FillWeight = 47.70442!
+        Me.NR_ANO.HeaderText = "Ano"
+        Me.NR_ANO.Name = "NR_ANO"
+        Me.NR_ANO.ReadOnly = True
+        Me.NR_ANO.Width = 60
+        '
+        'CD_MATERIAL
+        '
+        Me.CD_MATERIAL.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.None
+        Me.CD_MATERIAL.DataPropertyName = "CD_MATERIAL"
+        Me.CD_MATERIAL.HeaderText = "Cód."
+        Me.CD_MATERIAL.Name = "CD_MATERIAL"
+        Me.CD_MATERIAL.Width = 40
+        '
+        'DS_MATERIAL
+        '
+        Me.DS_MATERIAL.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.None
+        Me.DS_MATERIAL.DataPropertyName = "DS_MATERIAL"
+        Me.DS_MATERIAL.HeaderText = "Produto"
+        Me.DS_MATERIAL.Name = "DS_MATERIAL"
+        Me.DS_MATERIAL.Width = 150
+        '
+        'VL_JANEIRO
+        '
+        Me.VL_JANEIRO.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
+        Me.VL_JANEIRO.DataPropertyName = "VL_JANEIRO"
+        DataGridViewCellStyle3.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleRight
+        DataGridViewCellStyle3.Format = "N2"
+        DataGridViewCellStyle3.NullValue = "0"
+        Me.VL_JANEIRO.DefaultCellStyle = DataGridViewCellStyle3
+        Me.VL_JANEIRO.HeaderText = "Janeiro"
+        Me.VL_JANEIRO.Name = "VL_JANEIRO"
+        '
+        'VL_FEVEREIRO
+        '
+        Me.VL_FEVEREIRO.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
+        Me.VL_FEVEREIRO.DataPropertyName = "VL_FEVEREIRO"
+        DataGridViewCellStyle4.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleRight
+        DataGridViewCellStyle4.Format = "N2"
+        DataGridViewCellStyle4.NullValue = "0"
+        Me.VL_FEVEREIRO.DefaultCellStyle = DataGridViewCellStyle4
+        Me.VL_FEVEREIRO.HeaderText = "Fevereiro"
+        Me.VL_FEVEREIRO.Name = "VL_FEVEREIRO"
+        '
+        'VL_MARCO
+        '
+        Me.VL_MARCO.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
+        Me.VL_MARCO.DataPropertyName = "VL_MARCO"
+        DataGridViewCellStyle5.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleRight
+        DataGridViewCellStyle5.Format = "N2"
+        DataGridViewCellStyle5.NullValue = "0"
+        Me.VL_MARCO.DefaultCellStyle = DataGridViewCellStyle5
+        Me.VL_MARCO.HeaderText = "Março"
+        Me.VL_MARCO.Name = "VL_MARCO"
+        '
+        'VL_ABRIL
+        '
+        Me.VL_ABRIL.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
+        Me.VL_ABRIL.DataPropertyName = "VL_ABRIL"
+        DataGridViewCellStyle6.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleRight
+        DataGridViewCellStyle6.Format = "N2"
+        DataGridViewCellStyle6.NullValue = "0"
+        Me.VL_ABRIL.DefaultCellStyle = DataGridViewCellStyle6
+        Me.VL_ABRIL.HeaderText = "Abril"
+        Me.VL_ABRIL.Name = "VL_ABRIL"
+        '
+        'VL_MAIO
+        '
+        Me.VL_MAIO.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
+        Me.VL_MAIO.DataPropertyName = "VL_MAIO"
+        DataGridViewCellStyle7.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleRight
+        DataGridViewCellStyle7.Format = "N2"
+        DataGridViewCellStyle7.NullValue = "0"
+        Me.VL_MAIO.DefaultCellStyle = DataGridViewCellStyle7
+        Me.VL_MAIO.HeaderText = "Maio"
+        Me.VL_MAIO.Name = "VL_MAIO"
+        '
+        'VL_JUNHO
+        '
+        Me.VL_JUNHO.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
+        Me.VL_JUNHO.DataPropertyName = "VL_JUNHO"
+        DataGridViewCellStyle8.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleRight
+        DataGridViewCellStyle8.Format = "N2"
+        DataGridViewCellStyle8.NullValue = "0"
+        Me.VL_JUNHO.DefaultCellStyle = DataGridViewCellStyle8
+        Me.VL_JUNHO.HeaderText = "Junho"
+        Me.VL_JUNHO.Name = "VL_JUNHO"
+        '
+        'VL_JULHO
+        '
+        Me.VL_JULHO.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
+        Me.VL_JULHO.DataPropertyName = "VL_JULHO"
+        DataGridViewCellStyle9.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleRight
+        DataGridViewCellStyle9.Format = "N2"
+        DataGridViewCellStyle9.NullValue = "0"
+        Me.VL_JULHO.DefaultCellStyle = DataGridViewCellStyle9
+        Me.VL_JULHO.HeaderText = "Julho"
+        Me.VL_JULHO.Name = "VL_JULHO"
+        '
+        'VL_AGOSTO
+        '
+        Me.VL_AGOSTO.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
+        Me.VL_AGOSTO.DataPropertyName = "VL_AGOSTO"
+        DataGridViewCellStyle10.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleRight
+        DataGridViewCellStyle10.Format = "N2"
+        DataGridViewCellStyle10.NullValue = "0"
+        Me.VL_AGOSTO.DefaultCellStyle = DataGridViewCellStyle10
+        Me.VL_AGOSTO.HeaderText = "Agosto"
+        Me.VL_AGOSTO.Name = "VL_AGOSTO"
+        '
+        'VL_SETEMBRO
+        '
+        Me.VL_SETEMBRO.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
+        Me.VL_SETEMBRO.DataPropertyName = "VL_SETEMBRO"
+        DataGridViewCellStyle11.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleRight
+        DataGridViewCellStyle11.Format = "N2"
+        DataGridViewCellStyle11.NullValue = "0"
+        Me.VL_SETEMBRO.DefaultCellStyle = DataGridViewCellStyle11
+        Me.VL_SETEMBRO.HeaderText = "Setembro"
+        Me.VL_SETEMBRO.Name = "VL_SETEMBRO"
+        '
+        'VL_OUTUBRO
+        '
+        Me.VL_OUTUBRO.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
+        Me.VL_OUTUBRO.DataPropertyName = "VL_OUTUBRO"
+        DataGridViewCellStyle12.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleRight
+        DataGridViewCellStyle12.Format = "N2"
+        DataGridViewCellStyle12.NullValue = "0"
+        Me.VL_OUTUBRO.DefaultCellStyle = DataGridViewCellStyle12
+        Me.VL_OUTUBRO.HeaderText = "Outubro"
+        Me.VL_OUTUBRO.Name = "VL_OUTUBRO"
+        '
+        'VL_NOVEMBRO
+        '
+        Me.VL_NOVEMBRO.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
+        Me.VL_NOVEMBRO.DataPropertyName = "VL_NOVEMBRO"
+        DataGridViewCellStyle13.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleRight
+        DataGridViewCellStyle13.Format = "N2"
+        DataGridViewCellStyle13.NullValue = "0"
+        Me.VL_NOVEMBRO.DefaultCellStyle = DataGridViewCellStyle13
+        Me.VL_NOVEMBRO.HeaderText = "Novembro"
+        Me.VL_NOVEMBRO.Name = "VL_NOVEMBRO"
+        '
+        'VL_DEZEMBRO
+        '
+        Me.VL_DEZEMBRO.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
+        Me.VL_DEZEMBRO.DataPropertyName = "VL_DEZEMBRO"
+        DataGridViewCellStyle14.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleRight
+        DataGridViewCellStyle14.Format = "N2"
+        DataGridViewCellStyle14.NullValue = "0"
+        Me.VL_DEZEMBRO.DefaultCellStyle = DataGridViewCellStyle14
+        Me.VL_DEZEMBRO.HeaderText = "Dezembro"
+        Me.VL_DEZEMBRO.Name = "VL_DEZEMBRO"
+        '
+        'BTN_EXCLUIR_META
+        '
+        Me.BTN_EXCLUIR_META.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.None
+        Me.BTN_EXCLUIR_META.DataPropertyName = "BTN_EXCLUIR_META"
+        Me.BTN_EXCLUIR_META.HeaderText = "Remover"
+        Me.BTN_EXCLUIR_META.Name = "BTN_EXCLUIR_META"
+        Me.BTN_EXCLUIR_META.Resizable = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.BTN_EXCLUIR_META.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.Automatic
+        Me.BTN_EXCLUIR_META.Width = 60
+        '
+        'lkb_Filial
+        '
+        Me.lkb_Filial.AutoSize = True
+        Me.lkb_Filial.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lkb_Filial.LinkColor = System.Drawing.Color.Black
+        Me.lkb_Filial.Location = New System.Drawing.Point(41, 36)
+        Me.lkb_Filial.Name = "lkb_Filial"
+        Me.lkb_Filial.Size = New System.Drawing.Size(32, 13)
+        Me.lkb_Filial.TabIndex = 401
+        Me.lkb_Filial.TabStop = True
+        Me.lkb_Filial.Text = "Filial"
+        '
+        'lkb_Produto
+        '
+        Me.lkb_Produto.AutoSize = True
+        Me.lkb_Produto.Font = New System.Drawing.Font("Tahoma", 8.25!)
+        Me.lkb_Produto.LinkColor = System.Drawing.Color.Black
+        Me.lkb_Produto.Location = New System.Drawing.Point(28, 60)
+        Me.lkb_Produto.Name = "lkb_Produto"
+        Me.lkb_Produto.Size = New System.Drawing.Size(45, 13)
+        Me.lkb_Produto.TabIndex = 402
+        Me.lkb_Produto.TabStop = True
+        Me.lkb_Produto.Text = "Produto"
+        '
+        'frm_Materiais_Metas
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(1261, 497)
+        Me.Controls.Add(Me.dgv_Detalhamento)
+        Me.Controls.Add(Me.pnl_Adicianor)
+        Me.Controls.Add(Me.GroupBox1)
+        Me.Controls.Add(Me.StatusStrip1)
+        Me.Controls.Add(Me.bar_Menu)
+        Me.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.KeyPreview = True
+        Me.Name = "frm_Materiais_Metas"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Tag = "4"
+        Me.Text = "Cadastro de Metas - Produtos"
+        Me.bar_Menu.ResumeLayout(False)
+        Me.bar_Menu.PerformLayout()
+        Me.StatusStrip1.ResumeLayout(False)
+        Me.StatusStrip1.PerformLayout()
+        Me.GroupBox1.ResumeLayout(False)
+        Me.GroupBox1.PerformLayout()
+        Me.stb_Usuarios.ResumeLayout(False)
+        Me.stb_Usuarios.PerformLayout()
+        Me.pnl_Adicianor.ResumeLayout(False)
+        Me.pnl_Adicianor.PerformLayout()
+        CType(Me.dgv_Detalhamento, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents bar_Menu As ToolStrip
+    Friend WithEvents btn_Novo As ToolStripButton
+    Friend WithEvents btn_Editar As ToolStripButton
+    Friend WithEvents separador1 As ToolStripSeparator
+    Friend WithEvents btn_Imprimir As ToolStripButton
+    Friend WithEvents separador2 As ToolStripSeparator
+    Friend WithEvents btn_Salvar As ToolStripButton
+    Friend WithEvents btn_Cancelar As ToolStripButton
+    Friend WithEvents separador3 As ToolStripSeparator
+    Friend WithEvents btn_Ajuda As ToolStripButton
+    Friend WithEvents btn_Informacao As ToolStripButton
+    Friend WithEvents separador4 As ToolStripSeparator
+    Friend WithEvents btn_Sair As ToolStripButton
+    Friend WithEvents Loading As MRG.Controls.UI.LoadingCircleToolStripMenuItem
+    Friend WithEvents StatusStrip1 As StatusStrip
+    Friend WithEvents st_Status As ToolStripStatusLabel
+    Friend WithEvents btn_Historico_Alteracoes As ToolStripButton
+    Friend WithEvents GroupBox1 As GroupBox
+    Friend WithEvents stb_Usuarios As StatusStrip
+    Friend WithEvents ed_DtCadastro As ToolStripStatusLabel
+    Friend WithEvents lbl_DtCadastro As ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Cadastro As ToolStripStatusLabel
+    Friend WithEvents lbl_Usuario As ToolStripStatusLabel
+    Friend WithEvents ed_DtAtualizacao As ToolStripStatusLabel
+    Friend WithEvents lbl_DtAtualizacao As ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Atualizou As ToolStripStatusLabel
+    Friend WithEvents lbl_UsuarioAt As ToolStripStatusLabel
+    Friend WithEvents btn_Adicionar_Intervalo As Button
+    Friend WithEvents txt_NrAno As TextBox
+    Friend WithEvents pnl_Adicianor As Panel
+    Friend WithEvents Label2 As Label
+    Friend WithEvents dgv_Detalhamento As DataGridView
+    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+    Friend WithEvents btn_Comissoes As ToolStripButton
+    Friend WithEvents txt_Material As TextBox
+    Friend WithEvents btn_Material As Button
+    Friend WithEvents lbl_Material As Label
+    Friend WithEvents ed_Filial As TextBox
+    Friend WithEvents lbl_Filial As Label
+    Friend WithEvents CD_META As DataGridViewTextBoxColumn
+    Friend WithEvents NR_ANO As DataGridViewTextBoxColumn
+    Friend WithEvents CD_MATERIAL As DataGridViewTextBoxColumn
+    Friend WithEvents DS_MATERIAL As DataGridViewTextBoxColumn
+    Friend WithEvents VL_JANEIRO As DataGridViewTextBoxColumn
+    Friend WithEvents VL_FEVEREIRO As DataGridViewTextBoxColumn
+    Friend WithEvents VL_MARCO As DataGridViewTextBoxColumn
+    Friend WithEvents VL_ABRIL As DataGridViewTextBoxColumn
+    Friend WithEvents VL_MAIO As DataGridViewTextBoxColumn
+    Friend WithEvents VL_JUNHO As DataGridViewTextBoxColumn
+    Friend WithEvents VL_JULHO As DataGridViewTextBoxColumn
+    Friend WithEvents VL_AGOSTO As DataGridViewTextBoxColumn
+    Friend WithEvents VL_SETEMBRO As DataGridViewTextBoxColumn
+    Friend WithEvents VL_OUTUBRO As DataGridViewTextBoxColumn
+    Friend WithEvents VL_NOVEMBRO As DataGridViewTextBoxColumn
+    Friend WithEvents VL_DEZEMBRO As DataGridViewTextBoxColumn
+    Friend WithEvents BTN_EXCLUIR_META As DataGridViewButtonColumn
+    Friend WithEvents lkb_Produto As LinkLabel
+    Friend WithEvents lkb_Filial As LinkLabel
+End Class

@@ -1,0 +1,51 @@
+Partial Class frm_Montagem_Cargas
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents Nav_Bar As System.Windows.Forms.BindingNavigator
+    Friend WithEvents BindingNavigatorCountItem As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents btn_Ajuda As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BindingNavigatorMoveFirstItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorMovePreviousItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BindingNavigatorPositionItem As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents BindingNavigatorSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BindingNavigatorMoveNextItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorMoveLastItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Sair As System.Windows.Forms.ToolStripButton
+    Friend WithEvents sta_Info As System.Windows.Forms.StatusStrip
+    Friend WithEvents st_Pesquisa As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents dgv_Detalhamento As System.Windows.Forms.DataGridView
+    Friend WithEvents pnl_Itens As System.Windows.Forms.Panel
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Refresh As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Detalhamento As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents btn_Detalhamento_Carga As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Editar_Carga As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Excluir As System.Windows.Forms.ToolStripButton
+    Friend WithEvents gb_Filtro As GroupBox
+    Friend WithEvents txt_Rota As TextBox
+    Friend WithEvents lbl_Entidade As Label
+    Friend WithEvents btn_Entidade As Button
+    Friend WithEvents btn_Rota As Button
+    Friend WithEvents Label13 As Label
+    Friend WithEvents lbl_Rota As Label
+    Friend WithEvents txt_Entidade As TextBox
+    Friend WithEvents txt_DtFim As TextBox
+    Friend WithEvents Label2 As Label
+    Friend WithEvents txt_DtInicio As TextBox
+    Friend WithEvents Label15 As Label
+    Friend WithEvents dgv_Pesquisa As DataGridView
+    Friend WithEvents txt_NrDocumento_Inicial As TextBox
+    Friend WithEvents txt_NrDocumento_Final As TextBox
+    Friend WithEvents Label4 As Label
+    Friend WithEvents Label5 As Label
+    Friend WithEvents txt_VlInicial As TextBox
+    Friend WithEvents txt_VlFinal As TextBox
+    Friend WithEvents Label6 As Label
+    Friend WithEvents Label7 As Label
+    Friend WithEvents txt_DtEmissao_Inicial As TextBox
+End Class

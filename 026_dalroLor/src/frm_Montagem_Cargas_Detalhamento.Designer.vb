@@ -1,0 +1,49 @@
+Partial Class frm_Montagem_Cargas_Detalhamento
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents bar_Menu As System.Windows.Forms.ToolStrip
+    Friend WithEvents btn_Pesquisar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Ajuda As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Informacao As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Sair As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Executar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents pnl_Opcoes As System.Windows.Forms.Panel
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Nenhum As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Todos As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Limpar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents txt_DtInicio As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents txt_DtFim As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents txt_DtEmissao As System.Windows.Forms.TextBox
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents txt_Responsavel As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Responsavel As System.Windows.Forms.Button
+    Friend WithEvents lbl_Responsavel As System.Windows.Forms.Label
+    Friend WithEvents txt_Veiculo As System.Windows.Forms.TextBox
+    Friend WithEvents Label45 As System.Windows.Forms.Label
+    Friend WithEvents btn_Veiculo As System.Windows.Forms.Button
+    Friend WithEvents lbl_Veiculo As System.Windows.Forms.Label
+    Friend WithEvents txt_Entidade As System.Windows.Forms.TextBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents btn_Entidade As System.Windows.Forms.Button
+    Friend WithEvents lbl_Entidade As System.Windows.Forms.Label
+    Friend WithEvents txt_Rota As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Rota As System.Windows.Forms.Button
+    Friend WithEvents lbl_Rota As System.Windows.Forms.Label
+    Friend WithEvents gb_Filtro As System.Windows.Forms.GroupBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Codigo_Carga As System.Windows.Forms.Label
+    Friend WithEvents dgv_Carga As System.Windows.Forms.DataGridView
+    Friend WithEvents lbl_Forma_Pagamento As System.Windows.Forms.Label
+    Friend WithEvents btn_Forma_Pagamento As System.Windows.Forms.Button
+    Friend WithEvents Label40 As System.Windows.Forms.Label
+    Friend WithEvents txt_Forma_Pagamento As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Carteira As Label
+    Friend WithEvents btn_Carteira As Button
+End Class

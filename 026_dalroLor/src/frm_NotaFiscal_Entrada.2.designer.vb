@@ -1,0 +1,50 @@
+Partial Class frm_NotaFiscal_Entrada
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lbl_Transportador As System.Windows.Forms.Label
+    Friend WithEvents btn_Transportador As System.Windows.Forms.Button
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents txt_Transportador As System.Windows.Forms.TextBox
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents txt_NFE As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents ed_VlFunrural As System.Windows.Forms.TextBox
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents ed_VlIPI As System.Windows.Forms.TextBox
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents ed_VlICMS_Subst As System.Windows.Forms.TextBox
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents ed_VlBase_ICMS As System.Windows.Forms.TextBox
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents ed_VlBase_ICMS_Subst As System.Windows.Forms.TextBox
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents ed_NrItens As System.Windows.Forms.TextBox
+    Friend WithEvents ed_VlICMS As System.Windows.Forms.TextBox
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents btn_Detalhamento_Itens As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Detalhamento_Parcelas As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Detalhamento_IntegraçãoContabil As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents txt_OBS As System.Windows.Forms.TextBox
+    Friend WithEvents txt_VlDesconto As System.Windows.Forms.TextBox
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents txt_VlOutras As System.Windows.Forms.TextBox
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents txt_VlFrete_NF As System.Windows.Forms.TextBox
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents txt_VlFrete_Conhecimento As System.Windows.Forms.TextBox
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents txt_VlSeguro As System.Windows.Forms.TextBox
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents txt_DtEntrada As System.Windows.Forms.TextBox
+    Friend WithEvents txt_DtEmissao As System.Windows.Forms.TextBox
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents txt_Ordem_Compra As System.Windows.Forms.TextBox
+    Friend WithEvents pnl_Principal As System.Windows.Forms.Panel
+    Friend WithEvents lbl_Lista_Servico As System.Windows.Forms.Label
+    Friend WithEvents btn_Lista_Servico As System.Windows.Forms.Button
+End Class

@@ -1,0 +1,53 @@
+Partial Class frm_NotaFiscal_Entrada_Imposto_Retido
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label33 As Label
+    Friend WithEvents Label9 As Label
+    Friend WithEvents StatusStrip1 As StatusStrip
+    Friend WithEvents st_Status As ToolStripStatusLabel
+    Friend WithEvents GroupBox3 As GroupBox
+    Friend WithEvents Label25 As Label
+    Friend WithEvents ed_TotalVl_Produtos As TextBox
+    Friend WithEvents Label24 As Label
+    Friend WithEvents ed_VlCSLL As TextBox
+    Friend WithEvents Label23 As Label
+    Friend WithEvents ed_VlCofins As TextBox
+    Friend WithEvents Label21 As Label
+    Friend WithEvents ed_VlPIS As TextBox
+    Friend WithEvents Label22 As Label
+    Friend WithEvents ed_VlISSQN As TextBox
+    Friend WithEvents Label20 As Label
+    Friend WithEvents ed_VlIRRF As TextBox
+    Friend WithEvents Label18 As Label
+    Friend WithEvents Label19 As Label
+    Friend WithEvents ed_VlINSS As TextBox
+    Friend WithEvents ed_TotalQuantidade As TextBox
+    Friend WithEvents gb_Outros As GroupBox
+    Friend WithEvents Label47 As Label
+    Friend WithEvents txt_Imposto_CSLL As TextBox
+    Friend WithEvents Label46 As Label
+    Friend WithEvents txt_Imposto_Cofins As TextBox
+    Friend WithEvents Label45 As Label
+    Friend WithEvents txt_Imposto_PIS As TextBox
+    Friend WithEvents Label43 As Label
+    Friend WithEvents txt_VlTotal_PISCOFINS As TextBox
+    Friend WithEvents Label41 As Label
+    Friend WithEvents cmb_PadraoArquivos As ComboBox
+    Friend WithEvents Label44 As Label
+    Friend WithEvents txt_DtPagamento_INSS As TextBox
+    Friend WithEvents Label29 As Label
+    Friend WithEvents txt_DtPagamento_IRRF As TextBox
+    Friend WithEvents txt_DtPagamento_ISSQN As TextBox
+    Friend WithEvents txt_DtPagamento_CSLL As TextBox
+    Friend WithEvents txt_DtPagamento_COFINS As TextBox
+    Friend WithEvents txt_DtPagamento_PIS As TextBox
+    Friend WithEvents Label30 As Label
+    Friend WithEvents Label31 As Label
+    Friend WithEvents txt_VlContabil As TextBox
+    Friend WithEvents btn_Historico_Alteracoes As ToolStripButton
+    Friend WithEvents dgv_Detalhamento As DataGridView
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents stb_Usuarios As StatusStrip
+    Friend WithEvents ed_DtCadastro As ToolStripStatusLabel
+    Friend WithEvents lbl_DtCadastro As ToolStripStatusLabel
+End Class

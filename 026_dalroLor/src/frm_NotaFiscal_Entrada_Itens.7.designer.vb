@@ -1,0 +1,47 @@
+Partial Class frm_NotaFiscal_Entrada_Itens
+    Inherits System.Windows.Forms.Form
+    Friend WithEvents txt_Ordem_Servico As TextBox
+    Friend WithEvents lbl_Ordem_Servico As Label
+    Friend WithEvents btn_Ordem_Servico As Button
+    Friend WithEvents Label42 As Label
+    Friend WithEvents ToolStripMenuItem1 As ToolStripSeparator
+    Friend WithEvents btn_Qualificar_Fornecedor As ToolStripMenuItem
+    Friend WithEvents btn_Importar_leiaute_Contagem_Estoque As ToolStripMenuItem
+    Friend WithEvents btn_DadosAdicionais As ToolStripMenuItem
+    Friend WithEvents btn_Excluir As ToolStripDropDownButton
+    Friend WithEvents btn_Excluir_Item As ToolStripMenuItem
+    Friend WithEvents btn_Excluir_Multiplos As ToolStripMenuItem
+    Friend WithEvents pnl_QuantidadeReal As Panel
+    Friend WithEvents txtQuantidadeReal As TextBox
+    Friend WithEvents lbl_UnidadeQuantidadeReal As Label
+    Friend WithEvents Label43 As Label
+    Friend WithEvents pnl_TabelaContabil As Panel
+    Friend WithEvents txt_TabelaContabil As TextBox
+    Friend WithEvents Label41 As Label
+    Friend WithEvents btn_TabelaContabil As Button
+    Friend WithEvents lbl_TabelaContabil As Label
+    Friend WithEvents Panel26 As Panel
+    Friend WithEvents txt_VlFcpSt As TextBox
+    Friend WithEvents Label44 As Label
+    Friend WithEvents txt_PrFcpSt As TextBox
+    Friend WithEvents Label45 As Label
+    Friend WithEvents Panel28 As Panel
+    Friend WithEvents txtPorcentagemFCP As TextBox
+    Friend WithEvents Label46 As Label
+    Friend WithEvents txtValorFCP As TextBox
+    Friend WithEvents Label49 As Label
+    Friend WithEvents Label52 As Label
+    Friend WithEvents Label51 As Label
+    Friend WithEvents Label50 As Label
+    Friend WithEvents txt_Pr_ST_Retido As TextBox
+    Friend WithEvents txt_Vl_ICMSST_Retido As TextBox
+    Friend WithEvents txt_Base_ICMS_Retido As TextBox
+    Friend WithEvents btnDetalhamentoSuspensaoImpostos As ToolStripMenuItem
+    Friend WithEvents Label53 As Label
+    Friend WithEvents txtICMSSubstituto As TextBox
+    Friend WithEvents Panel27 As Panel
+    Friend WithEvents txtValorICMSMono As TextBox
+    Friend WithEvents Label54 As Label
+    Friend WithEvents Panel29 As Panel
+    Friend WithEvents txt_BaseIcmsUfDest As TextBox
+End Class

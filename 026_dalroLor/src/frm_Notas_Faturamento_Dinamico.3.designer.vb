@@ -1,0 +1,52 @@
+Partial Class frm_Notas_Faturamento_Dinamico
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txt_DtEmissao_Final As System.Windows.Forms.TextBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents btn_Faturar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents mnu_Nota As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnu_Nota_TransmitirNFe As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnl_Principal As System.Windows.Forms.Panel
+    Friend WithEvents gb_Filtros As System.Windows.Forms.GroupBox
+    Friend WithEvents btn_Pesquisar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents lbl_Serie_NF As System.Windows.Forms.Label
+    Friend WithEvents lbl_Codigo_Lancamento_NF As System.Windows.Forms.Label
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Todos As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Nenhum As System.Windows.Forms.ToolStripButton
+    Friend WithEvents txt_SerieNF As System.Windows.Forms.TextBox
+    Friend WithEvents btn_SerieNF As System.Windows.Forms.Button
+    Friend WithEvents lbl_SerieNF As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents btn_Imprimir As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents btn_Imprimir_Danfe As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Imprimir_Nota_Fiscal As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents X_Exibir_NF_Faturadas As System.Windows.Forms.CheckBox
+    Friend WithEvents lbl_Vendedor As System.Windows.Forms.Label
+    Friend WithEvents btn_Vendedor As System.Windows.Forms.Button
+    Friend WithEvents Label44 As System.Windows.Forms.Label
+    Friend WithEvents txt_Vendedor As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Regiao As System.Windows.Forms.Label
+    Friend WithEvents btn_Regiao As System.Windows.Forms.Button
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents txt_Regiao As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_NrDanfe_Impressas As System.Windows.Forms.Label
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Email As System.Windows.Forms.ToolStripButton
+    Friend WithEvents X_Exibir_NF_Pendentes As CheckBox
+    Friend WithEvents btn_Imprimir_Nota_Fiscal_Boleto As ToolStripMenuItem
+    Friend WithEvents X_Exibir_Notas_Fiscais_Servico_Sem_Status As CheckBox
+    Friend WithEvents btn_Consulta_Lote_NFS As ToolStripButton
+    Friend WithEvents labelGrupo As Label
+    Friend WithEvents btn_Grupo As Button
+    Friend WithEvents txt_Grupo As TextBox
+    Friend WithEvents lbl_Grupo_Entidade As Label
+    Friend WithEvents Label5 As Label
+    Friend WithEvents lblValorTotalBruto As Label
+    Friend WithEvents Label6 As Label
+    Friend WithEvents lblValorTotalRetencoes As Label
+    Friend WithEvents Label3 As Label
+    Friend WithEvents lblValorTotalLiquido As Label
+    Friend WithEvents tab_Principal As TabControl
+End Class

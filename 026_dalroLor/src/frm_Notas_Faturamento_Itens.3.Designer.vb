@@ -1,0 +1,55 @@
+Partial Class frm_Notas_Faturamento_Itens
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txt_Entidade_Venda_Ordem As System.Windows.Forms.TextBox
+    Friend WithEvents btn_NumerosDeSerie As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lbl_VlUnitario_Convertido As System.Windows.Forms.Label
+    Friend WithEvents lbl_NrQuantidade_Convertida As System.Windows.Forms.Label
+    Friend WithEvents lab_PrMargem_ST As System.Windows.Forms.Label
+    Friend WithEvents txt_PrMargem_ST As System.Windows.Forms.TextBox
+    Friend WithEvents txt_AliquotaICMS_ST As System.Windows.Forms.TextBox
+    Friend WithEvents lab_AliquotaICMS_ST As System.Windows.Forms.Label
+    Friend WithEvents lbl_Tabela_Preco As System.Windows.Forms.Label
+    Friend WithEvents lbl_Tabela_Preco_Nome As System.Windows.Forms.Label
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents txt_PrReducaoST As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Detalhamento_Informacao_Adicional As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Detalhamento_Atualizar_Valor_Unitario_Custo_Medio As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Detalhamento_Atualizar_Valor_Unitario_Valor_Venda_Cad_Produto As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lbl_Almoxarifado As System.Windows.Forms.Label
+    Friend WithEvents btn_Almoxarifado As System.Windows.Forms.Button
+    Friend WithEvents lab_Almoxarifado As System.Windows.Forms.Label
+    Friend WithEvents txt_Almoxarifado As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Atualizar_Natureza_Estoque As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lbl_Estoque As System.Windows.Forms.Label
+    Friend WithEvents lay_Produto As System.Windows.Forms.Panel
+    Friend WithEvents lay_Item As System.Windows.Forms.Panel
+    Friend WithEvents lay_CME As System.Windows.Forms.Panel
+    Friend WithEvents lay_Vendedor As System.Windows.Forms.Panel
+    Friend WithEvents lay_Obs As System.Windows.Forms.Panel
+    Friend WithEvents lay_Entidade_Venda_Ordem As System.Windows.Forms.Panel
+    Friend WithEvents lay_Almoxarifado As System.Windows.Forms.Panel
+    Friend WithEvents lay_Lote As System.Windows.Forms.Panel
+    Friend WithEvents lay_PrDesconto As System.Windows.Forms.Panel
+    Friend WithEvents lay_VlDesconto As System.Windows.Forms.Panel
+    Friend WithEvents lay_PrComissao As System.Windows.Forms.Panel
+    Friend WithEvents lay_PrReducao_ST As System.Windows.Forms.Panel
+    Friend WithEvents lay_PrReducao As System.Windows.Forms.Panel
+    Friend WithEvents lay_AliquotaIPI As System.Windows.Forms.Panel
+    Friend WithEvents lay_PrMargem_ST As System.Windows.Forms.Panel
+    Friend WithEvents lay_AliquotaICMS_ST As System.Windows.Forms.Panel
+    Friend WithEvents lay_Aliquota_ICMS As System.Windows.Forms.Panel
+    Friend WithEvents lay_VlTotal_Moeda As System.Windows.Forms.Panel
+    Friend WithEvents lay_VlTotal As System.Windows.Forms.Panel
+    Friend WithEvents lay_VlUnitario As System.Windows.Forms.Panel
+    Friend WithEvents lay_VlUnitario_Moeda As System.Windows.Forms.Panel
+    Friend WithEvents lay_Quantidade As System.Windows.Forms.Panel
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents txt_NrFCI As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
+    Friend WithEvents ToolStripStatusLabel1 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,56 @@
+Partial Class frm_Notas_Faturamento_Itens
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ed_TotalVl_Cofins As System.Windows.Forms.TextBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents ed_TotalVl_PIS As System.Windows.Forms.TextBox
+    Friend WithEvents Label23 As Label
+    Friend WithEvents ed_TotalVl_IPI As System.Windows.Forms.TextBox
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents ed_TotalVl_ICMSSubst As System.Windows.Forms.TextBox
+    Friend WithEvents Label22 As Label
+    Friend WithEvents ed_TotalVl_ICMS As System.Windows.Forms.TextBox
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents ed_TotalVlBase_ICMSSubst As System.Windows.Forms.TextBox
+    Friend WithEvents Label18 As Label
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents ed_TotalVlBase_ICMS As Windows.Forms.TextBox
+    Friend WithEvents ed_TotalQuantidade As System.Windows.Forms.TextBox
+    Friend WithEvents dgv_Detalhamento As System.Windows.Forms.DataGridView
+    Friend WithEvents Panel15 As System.Windows.Forms.Panel
+    Friend WithEvents txt_Obra As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Obra As System.Windows.Forms.Button
+    Friend WithEvents lbl_Obra As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents btn_Detalhamento_Atualizar_Valor_Unitario_Valor_Venda_Dois_Cad_Produto As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lbl_PrDesconto_Cascata As System.Windows.Forms.Label
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_VerificarEstoque_Itens_NF As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Detalhamento_Controle_Exportacao As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Excluir As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents btn_Excluir_Item As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Excluir_Multiplos As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lbl_Desconto_especial As Label
+    Friend WithEvents btn_Registro_Bloqueado_Edicao As Windows.Forms.ToolStripButton
+    Friend WithEvents lbkSaldoVendedor As Label
+    Friend WithEvents pnl_ValorUnitarioSt As Panel
+    Friend WithEvents lbl_valorUnitarioSt As Label
+    Friend WithEvents txt_ValorUnitarioSt As TextBox
+    Friend WithEvents lab_Valor_Unitario_St As Label
+    Friend WithEvents pnl_TabelaContabil As Panel
+    Friend WithEvents txt_TabelaContabil As TextBox
+    Friend WithEvents Label14 As Label
+    Friend WithEvents btn_TabelaContabil As Button
+    Friend WithEvents lbl_TabelaContabil As Label
+    Friend WithEvents btnCustos As Windows.Forms.ToolStripButton
+    Friend WithEvents pnlArmamento As Panel
+    Friend WithEvents txtArmamento As TextBox
+    Friend WithEvents btnArmamento As Button
+    Friend WithEvents lblArmamento As Label
+    Friend WithEvents lkbArmamento As LinkLabel
+    Friend WithEvents CD_ITEM As DataGridViewTextBoxColumn
+    Friend WithEvents CD_MATERIAL As DataGridViewTextBoxColumn
+    Friend WithEvents CD_IDENTIFICACAO As DataGridViewTextBoxColumn
+    Friend WithEvents DS_MATERIAL As DataGridViewTextBoxColumn
+    Friend WithEvents DS_UNIDADE As DataGridViewTextBoxColumn
+End Class

@@ -1,0 +1,54 @@
+Partial Class frm_Notas_Faturamento_NFSe
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btn_VisualizarDanfe As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Custos As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Importar_Dados As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Imprimir As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents btn_ImprimirLancamentoAtual As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Label44 As System.Windows.Forms.Label
+    Friend WithEvents ed_VlRetencoes As System.Windows.Forms.TextBox
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents stb_Usuarios As System.Windows.Forms.StatusStrip
+    Friend WithEvents ed_DtCadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_DtCadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Cadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_Usuario As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_DtAtualizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_DtAtualizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Atualizou As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_UsuarioAt As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents btn_Copiar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Historico_Alteracoes As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_ImprimirFatura As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_ConsultaSituacaoNFSe As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_ConsultaLoteNFSe As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lbl_RPS As System.Windows.Forms.Label
+    Friend WithEvents btn_Mensagem_ICMS_TRR As System.Windows.Forms.Button
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents ed_VlTotal_Descontos As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_OBSSped As System.Windows.Forms.Label
+    Friend WithEvents btn_OBSSped As System.Windows.Forms.Button
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents txt_OBSSped As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Gerar_Financeiro As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Regra_OBS As System.Windows.Forms.Button
+    Friend WithEvents lbl_Danfe_Impressa As Label
+    Friend WithEvents lbl_Vendedor_Indicador_Venda As Label
+    Friend WithEvents btn_Indicador_Venda As Button
+    Friend WithEvents txt_Vendedor_Indicador_Venda As TextBox
+    Friend WithEvents lab_UsuarioAutorizou_Credito As ToolStripStatusLabel
+    Friend WithEvents ed_UsuarioAutorizou_Credito As ToolStripStatusLabel
+    Friend WithEvents lbl_UsuarioAutorizou_Credito As ToolStripStatusLabel
+    Friend WithEvents btn_Reprocessar_Contas_AReceber As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem8 As ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem11 As ToolStripSeparator
+    Friend WithEvents btn_Contratos_Vinculados As ToolStripMenuItem
+    Friend WithEvents lab_VlRetencoes_Produtos As Label
+    Friend WithEvents ed_VlRetencoes_Produtos As TextBox
+    Friend WithEvents btn_Ajustar As ToolStripButton
+    Friend WithEvents btn_Vincular_Contratos As ToolStripMenuItem
+    Friend WithEvents lab_VlTotal_Materiais_Contrato As Label
+    Friend WithEvents ed_VlTotal_Materiais_Contrato As TextBox
+End Class

@@ -1,0 +1,52 @@
+Partial Class frm_Notas_Faturamento_NFSe
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lkb_Indicador_Venda As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkb_Moeda As System.Windows.Forms.LinkLabel
+    Friend WithEvents txt_Moeda As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Moeda As System.Windows.Forms.Button
+    Friend WithEvents lbl_Moeda As System.Windows.Forms.Label
+    Friend WithEvents lkb_Tabela_Preco As System.Windows.Forms.LinkLabel
+    Friend WithEvents txt_Tabela_Preco As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Tabela_Preco As System.Windows.Forms.Button
+    Friend WithEvents lbl_Tabela_Preco As System.Windows.Forms.Label
+    Friend WithEvents txt_VlCotacao As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents txt_TabelaContabil As System.Windows.Forms.TextBox
+    Friend WithEvents btn_TabelaContabil As System.Windows.Forms.Button
+    Friend WithEvents lbl_TabelaContabil As System.Windows.Forms.Label
+    Friend WithEvents btn_DMED As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnEnviarEDoc As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmbIntegradoEdoc As System.Windows.Forms.ComboBox
+    Friend WithEvents Label52 As System.Windows.Forms.Label
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnJsonZip As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VisualizarXMLNFSeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VisualizarPDFNFSeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents ed_ValorCbs As System.Windows.Forms.TextBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents ed_ValorIbsEstadual As System.Windows.Forms.TextBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents ed_ValorBaseImpostoSeletivo As System.Windows.Forms.TextBox
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents ed_ValorImpostoSeletivo As System.Windows.Forms.TextBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents ed_ValorBaseIbsCbs As System.Windows.Forms.TextBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents ed_ValorIbsMunicipal As System.Windows.Forms.TextBox
+    Friend WithEvents ReimpressaoDanfeXMLToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_DetalhamentoInformacaoExterior As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ImportarXMLNFSeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents Label64 As Label
+    Friend WithEvents txtTipoOperacao As TextBox
+    Friend WithEvents lblTipoOperacao As Label
+    Friend WithEvents btnTipoOperacao As Button
+    Friend WithEvents btnFormasMultiplasPagamento As Button
+    Friend WithEvents Label11 As Label
+End Class

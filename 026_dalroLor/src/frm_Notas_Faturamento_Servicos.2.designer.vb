@@ -1,0 +1,52 @@
+Partial Class frm_Notas_Faturamento_Servicos
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btn_Vendedor As System.Windows.Forms.Button
+    Friend WithEvents txt_Vendedor As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Unidade As System.Windows.Forms.Label
+    Friend WithEvents txt_OBS As System.Windows.Forms.TextBox
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents txt_AliquotaCSLL As System.Windows.Forms.TextBox
+    Friend WithEvents lab_AliquotaCSLL As System.Windows.Forms.Label
+    Friend WithEvents txt_AliquotaINSS As System.Windows.Forms.TextBox
+    Friend WithEvents lab_AliquotaINSS As System.Windows.Forms.Label
+    Friend WithEvents txt_AliquotaIRRF As System.Windows.Forms.TextBox
+    Friend WithEvents lab_AliquotaIRRF As System.Windows.Forms.Label
+    Friend WithEvents txt_AliquotaISS As System.Windows.Forms.TextBox
+    Friend WithEvents lab_ISS As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents ed_TotalVlCSLL As System.Windows.Forms.TextBox
+    Friend WithEvents lkb_Servico As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkb_Vendedor As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkb_CME As System.Windows.Forms.LinkLabel
+    Friend WithEvents txt_PrComissao As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents btn_Historico_Alteracoes As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Detalhamento As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents btn_Detalhamento_Comissoes As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents ed_TotalVl_Cofins As System.Windows.Forms.TextBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents ed_TotalVl_PIS As System.Windows.Forms.TextBox
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents txt_PrRed_ISS As System.Windows.Forms.TextBox
+    Friend WithEvents pnl_Principal As System.Windows.Forms.Panel
+    Friend WithEvents dgv_Detalhamento As System.Windows.Forms.DataGridView
+    Friend WithEvents stb_Usuarios As System.Windows.Forms.StatusStrip
+    Friend WithEvents ed_DtCadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_DtCadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Cadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_Usuario As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_DtAtualizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_DtAtualizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Atualizou As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_UsuarioAt As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents ed_TotalVlBase_INSS As System.Windows.Forms.TextBox
+    Friend WithEvents gb_Deducao_Inss As System.Windows.Forms.GroupBox
+    Friend WithEvents txt_VlCusto_Alimentacao As System.Windows.Forms.TextBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents txt_VlTransporte As System.Windows.Forms.TextBox
+End Class

@@ -1,0 +1,50 @@
+Partial Class frm_Notas_Faturamento_Servicos
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents txt_VlSubContratado As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Centro_Custo_Venda As System.Windows.Forms.Label
+    Friend WithEvents btn_Centro_Custo_Venda As System.Windows.Forms.Button
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents txt_Centro_Custo_Venda As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Conta_Gerencial_Saida As System.Windows.Forms.Label
+    Friend WithEvents btn_Conta_Gerencial_Saida As System.Windows.Forms.Button
+    Friend WithEvents Label44 As System.Windows.Forms.Label
+    Friend WithEvents txt_Conta_Gerencial_Saida As System.Windows.Forms.TextBox
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents ed_TotalVl_INSSRetido As System.Windows.Forms.TextBox
+    Friend WithEvents btn_TabelaPreco As System.Windows.Forms.Button
+    Friend WithEvents lbl_Tabela_Preco_Nome As System.Windows.Forms.Label
+    Friend WithEvents lbl_Tabela_Preco As System.Windows.Forms.Label
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents ed_TotalVl_IRRF_Retido As System.Windows.Forms.TextBox
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents ed_TotalVl_Cofins_Retido As System.Windows.Forms.TextBox
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents ed_TotalVl_PIS_Retido As System.Windows.Forms.TextBox
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents ed_TotalVlCSLL_Retido As System.Windows.Forms.TextBox
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents txt_PrDesconto As System.Windows.Forms.TextBox
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents txt_VlDesconto As System.Windows.Forms.TextBox
+    Friend WithEvents txt_Obra As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Obra As System.Windows.Forms.Button
+    Friend WithEvents lbl_Obra As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents txt_Motivo_VlUnitario As System.Windows.Forms.TextBox
+    Friend WithEvents lab_Motivo_VlUnitario As System.Windows.Forms.Label
+    Friend WithEvents btn_Excluir As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents btn_Excluir_Item As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Excluir_Multiplos As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents txt_VlUnitario_Moeda As System.Windows.Forms.TextBox
+    Friend WithEvents lab_VlUnitario_Moeda As System.Windows.Forms.Label
+    Friend WithEvents ed_VlTotal_Moeda As System.Windows.Forms.TextBox
+    Friend WithEvents lab_VlTotal_Moeda As System.Windows.Forms.Label
+    Friend WithEvents btn_Registro_Bloqueado_Edicao As System.Windows.Forms.ToolStripButton
+    Friend WithEvents lbkSaldoVendedor As System.Windows.Forms.Label
+    Friend WithEvents txt_TabelaContabil As System.Windows.Forms.TextBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents btn_TabelaContabil As System.Windows.Forms.Button
+    Friend WithEvents lbl_TabelaContabil As System.Windows.Forms.Label
+End Class

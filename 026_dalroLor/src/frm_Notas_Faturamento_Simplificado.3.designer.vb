@@ -1,0 +1,53 @@
+Partial Class frm_Notas_Faturamento_Simplificado
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btn_Custos As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Importar_Dados As System.Windows.Forms.ToolStripButton
+    Friend WithEvents txt_SerieNF As System.Windows.Forms.TextBox
+    Friend WithEvents btn_SerieNF As System.Windows.Forms.Button
+    Friend WithEvents lbl_SerieNF As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents btn_Imprimir As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents btn_ImprimirLancamentoAtual As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_ImprimirEtiquetaNF As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_ImprimirEtiquetaMateriais As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents stb_Usuarios As System.Windows.Forms.StatusStrip
+    Friend WithEvents ed_DtCadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_DtCadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Cadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_Usuario As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_DtAtualizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_DtAtualizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Atualizou As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_UsuarioAt As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents btn_Copiar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents txt_Codigo As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Cod As System.Windows.Forms.Label
+    Friend WithEvents btn_ImprimirFatura As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lbl_Moeda As System.Windows.Forms.Label
+    Friend WithEvents btn_Moeda As System.Windows.Forms.Button
+    Friend WithEvents txt_Moeda As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents txt_VlCotacao As System.Windows.Forms.TextBox
+    Friend WithEvents lkb_Cliente As System.Windows.Forms.LinkLabel
+    Friend WithEvents btn_ImprimirLaudo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lbl_RPS As Label
+    Friend WithEvents lbl_OBSSped As Label
+    Friend WithEvents btn_OBSSped As Button
+    Friend WithEvents Label9 As Label
+    Friend WithEvents txt_OBSSped As TextBox
+    Friend WithEvents lbl_Danfe_Impressa As Label
+    Friend WithEvents lab_UsuarioAutorizou_Credito As ToolStripStatusLabel
+    Friend WithEvents ed_UsuarioAutorizou_Credito As ToolStripStatusLabel
+    Friend WithEvents lbl_UsuarioAutorizou_Credito As ToolStripStatusLabel
+    Friend WithEvents ToolStripMenuItem9 As ToolStripSeparator
+    Friend WithEvents btn_Imprimir_Romaneio As ToolStripMenuItem
+    Friend WithEvents Panel41 As Panel
+    Friend WithEvents Panel36 As Panel
+    Friend WithEvents Panel34 As Panel
+    Friend WithEvents Panel_DataEntrega As Panel
+    Friend WithEvents Panel12 As Panel
+    Friend WithEvents Panel11 As Panel
+End Class

@@ -1,0 +1,53 @@
+Partial Class frm_Orcamentos_Configuracoes
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cmb_Faturamento_Rapido As System.Windows.Forms.ComboBox
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Regra_Obs_Gerar_NF As System.Windows.Forms.ComboBox
+    Friend WithEvents txt_Carteira As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Carteira As System.Windows.Forms.Label
+    Friend WithEvents btn_Carteira As System.Windows.Forms.Button
+    Friend WithEvents txt_FrPagto As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_FrPagto As System.Windows.Forms.Label
+    Friend WithEvents btn_FrPagto As System.Windows.Forms.Button
+    Friend WithEvents Label38 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Utilizar_VlCusto_Digitado As System.Windows.Forms.ComboBox
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Habilitar_Comissao As System.Windows.Forms.ComboBox
+    Friend WithEvents Label40 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Validar_Estoque_Gerar_Pedido As System.Windows.Forms.ComboBox
+    Friend WithEvents txt_VlPadrao_Frete As System.Windows.Forms.TextBox
+    Friend WithEvents Label42 As System.Windows.Forms.Label
+    Friend WithEvents Label41 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Obrigatorio_Informar_Tipo_Orcamento As System.Windows.Forms.ComboBox
+    Friend WithEvents txt_Tipo_Orcamento_Padrao As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Tipo_Orcamento_Padrao As System.Windows.Forms.Button
+    Friend WithEvents lbl_Tipo_Orcamento_Padrao As System.Windows.Forms.Label
+    Friend WithEvents Label56 As System.Windows.Forms.Label
+    Friend WithEvents Label43 As System.Windows.Forms.Label
+    Friend WithEvents Label44 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Validar_Melhor_Dia_Forma_Pagamento As System.Windows.Forms.ComboBox
+    Friend WithEvents Label45 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Metodo_Calculo_Margens_Orcamento As System.Windows.Forms.ComboBox
+    Friend WithEvents Label46 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Validar_Comissao_Valor_Venda_Tabela As System.Windows.Forms.ComboBox
+    Friend WithEvents Label47 As System.Windows.Forms.Label
+    Friend WithEvents txt_Frete As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Frete As System.Windows.Forms.Button
+    Friend WithEvents lbl_Frete As System.Windows.Forms.Label
+    Friend WithEvents Label49 As System.Windows.Forms.Label
+    Friend WithEvents Label48 As System.Windows.Forms.Label
+    Friend WithEvents cmb_CancelarNF_Vinculada As System.Windows.Forms.ComboBox
+    Friend WithEvents Label50 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Obrigar_Indicador_Venda As System.Windows.Forms.ComboBox
+    Friend WithEvents lkb_Empresa As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkb_Filial As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkb_Forma_Pagamento As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkb_Carteira As System.Windows.Forms.LinkLabel
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Adiantamento_Cliente As System.Windows.Forms.ComboBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents txt_filialOrigemTransferencia As System.Windows.Forms.TextBox
+End Class

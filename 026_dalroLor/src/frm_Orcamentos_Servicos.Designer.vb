@@ -1,0 +1,54 @@
+Partial Class frm_Orcamentos_Servicos
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lbl_DtAtualizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Atualizou As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_UsuarioAt As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents Label33 As Label
+    Friend WithEvents dgv_Detalhamento As DataGridView
+    Friend WithEvents txt_AliquotaISS As TextBox
+    Friend WithEvents lab_ISS As Label
+    Friend WithEvents btn_TabelaPreco As Button
+    Friend WithEvents lbl_Tabela_Preco_Nome As Label
+    Friend WithEvents lbl_Tabela_Preco As Label
+    Friend WithEvents lbl_SubDepartamento As Label
+    Friend WithEvents btn_SubDepartamento As Button
+    Friend WithEvents Label20 As Label
+    Friend WithEvents txt_SubDepartamento As TextBox
+    Friend WithEvents lbl_Departamento As Label
+    Friend WithEvents btn_Departamento As Button
+    Friend WithEvents Label9 As Label
+    Friend WithEvents txt_Departamento As TextBox
+    Friend WithEvents btn_Excluir As ToolStripDropDownButton
+    Friend WithEvents btn_Excluir_Item As ToolStripMenuItem
+    Friend WithEvents btn_Excluir_Multiplos As ToolStripMenuItem
+    Friend WithEvents lbl_NrAltura As Label
+    Friend WithEvents lbl_NrLargura As Label
+    Friend WithEvents lbl_NrMetro_Quadrado As Label
+    Friend WithEvents lbl_NrMetro_Quadrado_Calculado As Label
+    Friend WithEvents txt_VlUnitario_Moeda As TextBox
+    Friend WithEvents lab_VlUnitario_Moeda As Label
+    Friend WithEvents ed_VlTotal_Moeda As TextBox
+    Friend WithEvents lab_VlTotal_Moeda As Label
+    Friend WithEvents CD_ITEM As DataGridViewTextBoxColumn
+    Friend WithEvents CD_SERVICO As DataGridViewTextBoxColumn
+    Friend WithEvents DS_SERVICO As DataGridViewTextBoxColumn
+    Friend WithEvents DS_DEPARTAMENTO As DataGridViewTextBoxColumn
+    Friend WithEvents DS_SUBDEPARTAMENTO As DataGridViewTextBoxColumn
+    Friend WithEvents NR_QUANTIDADE As DataGridViewTextBoxColumn
+    Friend WithEvents VL_UNITARIO As DataGridViewTextBoxColumn
+    Friend WithEvents VL_UNITARIO_MOEDA As DataGridViewTextBoxColumn
+    Friend WithEvents VL_TOTAL As DataGridViewTextBoxColumn
+    Friend WithEvents VL_TOTAL_MOEDA As DataGridViewTextBoxColumn
+    Friend WithEvents CD_ID As DataGridViewTextBoxColumn
+    Friend WithEvents label_VlTotalDesconto As Label
+    Friend WithEvents ed_VlDesconto As TextBox
+    Friend WithEvents txt_VlDesconto As TextBox
+    Friend WithEvents label_VlDesconto As Label
+    Friend WithEvents lbl_PrDesconto_Cascata As Label
+    Friend WithEvents txt_PrDesconto As TextBox
+    Friend WithEvents label_PrDesconto As Label
+    Friend WithEvents txt_obra As TextBox
+    Friend WithEvents btn_obra As Button
+    Friend WithEvents lbl_obra As Label
+End Class

@@ -1,0 +1,54 @@
+Partial Class frm_Ordem_Producao
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents bar_Menu As System.Windows.Forms.ToolStrip
+    Friend WithEvents btn_Novo As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Editar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Excluir As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Pesquisar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Salvar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Cancelar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Ajuda As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Informacao As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Sair As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Cod As System.Windows.Forms.Label
+    Friend WithEvents btn_Detalhamento As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents ed_NrItens As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Detalhamento_Consumo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents txt_OBS As System.Windows.Forms.TextBox
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents txt_DtEntrega As System.Windows.Forms.TextBox
+    Friend WithEvents txt_DtEntrada As System.Windows.Forms.TextBox
+    Friend WithEvents pnl_Principal As System.Windows.Forms.Panel
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Importar_Doc As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Custos As System.Windows.Forms.ToolStripButton
+    Friend WithEvents txt_Cliente As System.Windows.Forms.TextBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents btn_Cliente As System.Windows.Forms.Button
+    Friend WithEvents lbl_Cliente As System.Windows.Forms.Label
+    Friend WithEvents ImprimirRomaneioToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents btn_Detalhamento_Producao As ToolStripMenuItem
+    Friend WithEvents lbl_Status As Label
+    Friend WithEvents Label24 As Label
+    Friend WithEvents ed_Status As TextBox
+    Friend WithEvents ed_Filial As TextBox
+    Friend WithEvents Label3 As Label
+    Friend WithEvents btn_Filial As Button
+    Friend WithEvents lbl_Filial As Label
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents btn_Finalizar As ToolStripButton
+    Friend WithEvents btn_CancelaOP As ToolStripButton
+    Friend WithEvents stb_Usuarios As StatusStrip
+    Friend WithEvents ed_DtCadastro As ToolStripStatusLabel
+End Class

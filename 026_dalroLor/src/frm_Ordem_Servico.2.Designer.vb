@@ -1,0 +1,51 @@
+Partial Class frm_Ordem_Servico
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label33 As Label
+    Friend WithEvents ed_DtAutorizacao_Credito As ToolStripStatusLabel
+    Friend WithEvents lbl_DtAutorizacao_Credito As ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Autorizou_Credito As ToolStripStatusLabel
+    Friend WithEvents lbl_Usuario_Autorizou_Credito As ToolStripStatusLabel
+    Friend WithEvents btn_Cancelar As ToolStripButton
+    Friend WithEvents btn_Detalhamento_Equipamentos As ToolStripMenuItem
+    Friend WithEvents txt_VlFrete_NF As TextBox
+    Friend WithEvents Label35 As Label
+    Friend WithEvents btn_Gerar_Nota_Fiscal_Entrada_Outras_NF As ToolStripMenuItem
+    Friend WithEvents btn_Gerar_Nota_Fiscal_Devolucao_Outras_NF As ToolStripMenuItem
+    Friend WithEvents txt_DtLancamento As TextBox
+    Friend WithEvents Label34 As Label
+    Friend WithEvents txt_NrBloco As TextBox
+    Friend WithEvents Label36 As Label
+    Friend WithEvents txt_HrChegada As TextBox
+    Friend WithEvents Label40 As Label
+    Friend WithEvents txt_HrSaida As TextBox
+    Friend WithEvents Label39 As Label
+    Friend WithEvents ToolStripMenuItem1 As ToolStripSeparator
+    Friend WithEvents btn_Nova_Anotacao_Agenda As ToolStripMenuItem
+    Friend WithEvents btn_Abrir_Agenda_Compromissos As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As ToolStripSeparator
+    Friend WithEvents btn_Imprimir_Romaneio As ToolStripMenuItem
+    Friend WithEvents btn_ImprimirOrdemDeServico_Mod2 As ToolStripMenuItem
+    Friend WithEvents btn_ImprimirOrdemDeServico_Mod3 As ToolStripMenuItem
+    Friend WithEvents txt_Tipo_Atendimento As TextBox
+    Friend WithEvents Label16 As Label
+    Friend WithEvents btn_Tipo_Atendimento As Button
+    Friend WithEvents lbl_Tipo_Atendimento As Label
+    Friend WithEvents btn_Detalhamento_Materia_Prima As ToolStripMenuItem
+    Friend WithEvents btn_Gerar_Requisicao_Produtos As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem4 As ToolStripSeparator
+    Friend WithEvents btn_Rastreamento As ToolStripMenuItem
+    Friend WithEvents Panel22 As Panel
+    Friend WithEvents Panel21 As Panel
+    Friend WithEvents Panel20 As Panel
+    Friend WithEvents Panel19 As Panel
+    Friend WithEvents Panel18 As Panel
+    Friend WithEvents Panel17 As Panel
+    Friend WithEvents Panel16 As Panel
+    Friend WithEvents Panel15 As Panel
+    Friend WithEvents Panel14 As Panel
+    Friend WithEvents Panel13 As Panel
+    Friend WithEvents Panel11 As Panel
+    Friend WithEvents Panel10 As Panel
+    Friend WithEvents Panel9 As Panel
+End Class

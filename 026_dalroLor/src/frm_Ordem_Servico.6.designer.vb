@@ -1,0 +1,49 @@
+Partial Class frm_Ordem_Servico
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lkb_Veiculo As System.Windows.Forms.LinkLabel
+    Friend WithEvents txt_Veiculo As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Veiculo As System.Windows.Forms.Button
+    Friend WithEvents lbl_Veiculo As System.Windows.Forms.Label
+    Friend WithEvents pnlRenavam As System.Windows.Forms.Panel
+    Friend WithEvents txt_NrRenavam As System.Windows.Forms.TextBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents pnlPlaca As System.Windows.Forms.Panel
+    Friend WithEvents txt_NrPlaca As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents pnlAnoModelo As System.Windows.Forms.Panel
+    Friend WithEvents txt_Ano_Modelo As System.Windows.Forms.TextBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents pnlAnoFabricacao As System.Windows.Forms.Panel
+    Friend WithEvents txt_Ano_Fabricacao As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents pnlQuilometragem As System.Windows.Forms.Panel
+    Friend WithEvents txt_Quilometragem As System.Windows.Forms.TextBox
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents pnlHoraEntrega As System.Windows.Forms.Panel
+    Friend WithEvents txt_HrEntrega As System.Windows.Forms.TextBox
+    Friend WithEvents Label38 As System.Windows.Forms.Label
+    Friend WithEvents pnlDataEntrega As System.Windows.Forms.Panel
+    Friend WithEvents txt_DtEntrega As System.Windows.Forms.TextBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents pnlHoraInicio As System.Windows.Forms.Panel
+    Friend WithEvents txt_Hora_Inicio As System.Windows.Forms.TextBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents pnlDataGarantia As System.Windows.Forms.Panel
+    Friend WithEvents txt_DtGarantia As System.Windows.Forms.TextBox
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents pnlEnviarOrcamento As System.Windows.Forms.Panel
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Enviar As System.Windows.Forms.ComboBox
+    Friend WithEvents btnVoltaStatus As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnAtualizaStatus As System.Windows.Forms.ToolStripButton
+    Friend WithEvents pnlValorFreteFob As System.Windows.Forms.Panel
+    Friend WithEvents txtValorFreteFOB As System.Windows.Forms.TextBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents pnl_PrazoEntrega As System.Windows.Forms.Panel
+    Friend WithEvents txt_PrEntrega As System.Windows.Forms.TextBox
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents btn_PrEntrega As System.Windows.Forms.Button
+    Friend WithEvents lbl_PrEntrega As System.Windows.Forms.Label
+    Friend WithEvents lbkSaldoVendedor As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,56 @@
+Partial Class frm_Ordem_Servico_Agrupamento
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txt_FrPagto As TextBox
+    Friend WithEvents gb_Pesquisar As GroupBox
+    Friend WithEvents Label6 As Label
+    Friend WithEvents Label26 As Label
+    Friend WithEvents lbl_VlTotal_Geral As Label
+    Friend WithEvents pnl_Principal As Panel
+    Friend WithEvents Label16 As Label
+    Friend WithEvents Label24 As Label
+    Friend WithEvents cmb_Metodo_Agrupamento As ComboBox
+    Friend WithEvents Label12 As Label
+    Friend WithEvents txt_Carteira_OS As TextBox
+    Friend WithEvents Label13 As Label
+    Friend WithEvents btn_Carteira_OS As Button
+    Friend WithEvents lbl_FrPagto_OS As Label
+    Friend WithEvents lbl_Carteira_OS As Label
+    Friend WithEvents btn_FrPagto_OS As Button
+    Friend WithEvents txt_FrPagto_OS As TextBox
+    Friend WithEvents txt_Tecnico As TextBox
+    Friend WithEvents btn_Tecnico As Button
+    Friend WithEvents lbl_Tecnico As Label
+    Friend WithEvents Label3 As Label
+    Friend WithEvents gb_OS_Agrupada As GroupBox
+    Friend WithEvents txt_Status_Situacao_OS As TextBox
+    Friend WithEvents Label18 As Label
+    Friend WithEvents lbl_Status_Situacao_OS As Label
+    Friend WithEvents btn_Status_Situacao_OS As Button
+    Friend WithEvents chb_Exibir_OS_Agrupadas As CheckBox
+    Friend WithEvents txt_Status_Situacao As TextBox
+    Friend WithEvents Label5 As Label
+    Friend WithEvents lbl_Status_Situacao As Label
+    Friend WithEvents btn_Status_Situacao As Button
+    Friend WithEvents Label7 As Label
+    Friend WithEvents txt_Cliente_Digitado As TextBox
+    Friend WithEvents Panel2 As Panel
+    Friend WithEvents Label15 As Label
+    Friend WithEvents Label19 As Label
+    Friend WithEvents lbl_NrQtde_Servicos As Label
+    Friend WithEvents lbl_VlTotal_Servicos As Label
+    Friend WithEvents Label9 As Label
+    Friend WithEvents Label14 As Label
+    Friend WithEvents lbl_NrQtde_Itens As Label
+    Friend WithEvents lbl_VlTotal_Itens As Label
+    Friend WithEvents tab_Principal As TabControl
+    Friend WithEvents tab_Produtos As TabPage
+    Friend WithEvents dgv_Pesquisa_Itens As DataGridView
+    Friend WithEvents CD_ITEM As DataGridViewTextBoxColumn
+    Friend WithEvents CD_MATERIAL_ITEM As DataGridViewTextBoxColumn
+    Friend WithEvents DS_MATERIAL_ITEM As DataGridViewTextBoxColumn
+    Friend WithEvents NR_QUANTIDADE_ITEM As DataGridViewTextBoxColumn
+    Friend WithEvents VL_UNITARIO_ITEM As DataGridViewTextBoxColumn
+    Friend WithEvents VL_TOTAL_ITEM As DataGridViewTextBoxColumn
+    Friend WithEvents tab_Servicos As TabPage
+End Class

@@ -1,0 +1,50 @@
+Partial Class frm_Ordem_Servico_Simplificado
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Panel9 As System.Windows.Forms.Panel
+    Friend WithEvents Panel8 As System.Windows.Forms.Panel
+    Friend WithEvents Panel7 As System.Windows.Forms.Panel
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents lay_Produto As System.Windows.Forms.Panel
+    Friend WithEvents Panel33 As System.Windows.Forms.Panel
+    Friend WithEvents lbl_Obra As System.Windows.Forms.Label
+    Friend WithEvents txt_Obra As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Obra As System.Windows.Forms.Button
+    Friend WithEvents btn_Itens_NF_Entrada_Vinculados As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Panel34 As System.Windows.Forms.Panel
+    Friend WithEvents txt_Terceiro As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Terceiro As System.Windows.Forms.Button
+    Friend WithEvents lbl_Terceiro As System.Windows.Forms.Label
+    Friend WithEvents Panel35 As System.Windows.Forms.Panel
+    Friend WithEvents txt_DtGarantia As System.Windows.Forms.TextBox
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents pnl_Tabela_Preco As System.Windows.Forms.Panel
+    Friend WithEvents txt_Tabela_Preco As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Tabela_Preco As System.Windows.Forms.Button
+    Friend WithEvents lbl_Tabela_Preco As System.Windows.Forms.Label
+    Friend WithEvents lkb_Carteira As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkb_Forma_Pagamento As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkb_Vendedor As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkb_Equipamento As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkb_Obra As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkb_Terceiro As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkb_Tabela_Preco As System.Windows.Forms.LinkLabel
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents ed_VlDesconto_Servicos As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Contato As System.Windows.Forms.Button
+    Friend WithEvents pnl_Moeda As System.Windows.Forms.Panel
+    Friend WithEvents txt_Moeda As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Moeda As System.Windows.Forms.Button
+    Friend WithEvents lbl_Moeda As System.Windows.Forms.Label
+    Friend WithEvents label_Moeda As System.Windows.Forms.Label
+    Friend WithEvents btn_Atualizar_Valor_Ultima_Cotacao As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnlCotacao As System.Windows.Forms.Panel
+    Friend WithEvents txt_VlCotacao As System.Windows.Forms.TextBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Panel36 As System.Windows.Forms.Panel
+End Class

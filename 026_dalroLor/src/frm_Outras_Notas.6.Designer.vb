@@ -1,0 +1,51 @@
+Partial Class frm_Outras_Notas
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btn_ReferenciarNFe As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Label47 As System.Windows.Forms.Label
+    Friend WithEvents ed_VlRoyaltie As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Ajustar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents txt_SerieNF As System.Windows.Forms.TextBox
+    Friend WithEvents btn_SerieNF As System.Windows.Forms.Button
+    Friend WithEvents lbl_SerieNF As System.Windows.Forms.Label
+    Friend WithEvents Label48 As System.Windows.Forms.Label
+    Friend WithEvents btn_Imprimir As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents btn_ImprimirEtiquetasNF As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_ImprimirEtiquetasMateriais As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_ImprimirLancamentoAtual As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents txt_VlFrete_FOB As System.Windows.Forms.TextBox
+    Friend WithEvents Label49 As System.Windows.Forms.Label
+    Friend WithEvents txt_Lacres As System.Windows.Forms.TextBox
+    Friend WithEvents Label50 As System.Windows.Forms.Label
+    Friend WithEvents txt_Transportador_Redespacho As System.Windows.Forms.TextBox
+    Friend WithEvents Label51 As System.Windows.Forms.Label
+    Friend WithEvents btn_Transportador_Redespacho As System.Windows.Forms.Button
+    Friend WithEvents lbl_Transportador_Redespacho As System.Windows.Forms.Label
+    Friend WithEvents ed_NrPeso_Destino As System.Windows.Forms.TextBox
+    Friend WithEvents Label52 As System.Windows.Forms.Label
+    Friend WithEvents stb_Usuarios As System.Windows.Forms.StatusStrip
+    Friend WithEvents ed_DtCadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_DtCadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Cadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_Usuario As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_DtAtualizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_DtAtualizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Atualizou As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_UsuarioAt As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents btn_Importar_Dados As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Copiar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents txt_Codigo As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Cod As System.Windows.Forms.Label
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_DisponibilizarArquivoXMLNFeViaFTP As ToolStripMenuItem
+    Friend WithEvents btn_Custos As ToolStripButton
+    Friend WithEvents btn_Historico_Alteracoes As ToolStripButton
+    Friend WithEvents lab_UF_Embarque As Label
+    Friend WithEvents txt_UF_Embarque As TextBox
+    Friend WithEvents lab_Local_Embarque As Label
+    Friend WithEvents txt_Local_Embarque As TextBox
+    Friend WithEvents lbl_UF_Embarque As Label
+    Friend WithEvents ToolStripMenuItem3 As ToolStripSeparator
+    Friend WithEvents btn_Informar_Chegada_Mercadoria As ToolStripMenuItem
+End Class

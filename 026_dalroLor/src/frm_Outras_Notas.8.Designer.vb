@@ -1,0 +1,51 @@
+Partial Class frm_Outras_Notas
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lkb_Carteira As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkb_Veiculo As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkb_Transportador As System.Windows.Forms.LinkLabel
+    Friend WithEvents btn_Reprocessar_Faturamento As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents pnl_Ind_Pres As System.Windows.Forms.Panel
+    Friend WithEvents cmb_Nr_Ind_Pres As System.Windows.Forms.ComboBox
+    Friend WithEvents Label300 As System.Windows.Forms.Label
+    Friend WithEvents ReferênciarCupomToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Pnl_Destino_Operacao As System.Windows.Forms.Panel
+    Friend WithEvents cmb_Nr_Destino_Operacao As System.Windows.Forms.ComboBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents pnl_TabelaContabil As System.Windows.Forms.Panel
+    Friend WithEvents txt_TabelaContabil As System.Windows.Forms.TextBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents btn_TabelaContabil As System.Windows.Forms.Button
+    Friend WithEvents lbl_TabelaContabil As System.Windows.Forms.Label
+    Friend WithEvents btn_Ajustar_Valores_Rateados As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Atualizar_Ficha_Tecnica As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnIntegrarMivorioZen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ed_ValorCOFINS As TextBox
+    Friend WithEvents ed_ValorBaseCOFINS As TextBox
+    Friend WithEvents ed_ValorPIS As TextBox
+    Friend WithEvents ed_ValorBasePIS As TextBox
+    Friend WithEvents labelValorBasePIS As Label
+    Friend WithEvents labelValorBaseCOFINS As Label
+    Friend WithEvents labelValorCOFINS As Label
+    Friend WithEvents labelValorPIS As Label
+    Friend WithEvents btn_Registro_Bloqueado_Edicao As ToolStripButton
+    Friend WithEvents lbVlFcpSt As Label
+    Friend WithEvents txtVlFcpSt As TextBox
+    Friend WithEvents btnDevolucaoTalroLix As ToolStripMenuItem
+    Friend WithEvents btnEnviarEDoc As ToolStripButton
+    Friend WithEvents Panel45 As Panel
+    Friend WithEvents cmbEnviadoEdoc As ComboBox
+    Friend WithEvents Label12 As Label
+    Friend WithEvents Panel46 As Panel
+    Friend WithEvents cmbFinalidadeConsumo As ComboBox
+    Friend WithEvents Label17 As Label
+    Friend WithEvents Label19 As Label
+    Friend WithEvents ed_txtValorSenar As TextBox
+    Friend WithEvents btnFormasMultiplasPagamento As Button
+    Friend WithEvents Panel47 As Panel
+    Friend WithEvents txt_Unidade_Produtiva As TextBox
+    Friend WithEvents lbl_Unidade_Produtiva As Label
+    Friend WithEvents tag_UProdutiva As Button
+End Class

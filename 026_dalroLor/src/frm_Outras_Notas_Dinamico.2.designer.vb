@@ -1,0 +1,52 @@
+Partial Class frm_Outras_Notas_Dinamico
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents BindingNavigatorCountItem As ToolStripLabel
+    Friend WithEvents BindingNavigatorMoveFirstItem As ToolStripButton
+    Friend WithEvents BindingNavigatorMovePreviousItem As ToolStripButton
+    Friend WithEvents BindingNavigatorSeparator As ToolStripSeparator
+    Friend WithEvents BindingNavigatorPositionItem As ToolStripTextBox
+    Friend WithEvents BindingNavigatorSeparator1 As ToolStripSeparator
+    Friend WithEvents BindingNavigatorMoveNextItem As ToolStripButton
+    Friend WithEvents BindingNavigatorMoveLastItem As ToolStripButton
+    Friend WithEvents BindingNavigatorSeparator2 As ToolStripSeparator
+    Friend WithEvents nav_Bar As BindingNavigator
+    Friend WithEvents ToolStripLabel1 As ToolStripLabel
+    Friend WithEvents btn_Ajuda As ToolStripButton
+    Friend WithEvents btn_Limpar As ToolStripButton
+    Friend WithEvents ToolStripButton1 As ToolStripButton
+    Friend WithEvents ToolStripButton2 As ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+    Friend WithEvents ToolStripTextBox1 As ToolStripTextBox
+    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
+    Friend WithEvents ToolStripButton3 As ToolStripButton
+    Friend WithEvents ToolStripButton4 As ToolStripButton
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents btn_Sair As ToolStripButton
+    Friend WithEvents lbl_Entidade As Label
+    Friend WithEvents btn_Entidade As Button
+    Friend WithEvents Label8 As Label
+    Friend WithEvents txt_Entidade As TextBox
+    Friend WithEvents lbl_Filial As Label
+    Friend WithEvents btn_Filial As Button
+    Friend WithEvents Label4 As Label
+    Friend WithEvents txt_Filial As TextBox
+    Friend WithEvents txt_VlInicial As TextBox
+    Friend WithEvents txt_VlFinal As TextBox
+    Friend WithEvents Label1 As Label
+    Friend WithEvents Label2 As Label
+    Friend WithEvents ToolStripSeparator6 As ToolStripSeparator
+    Friend WithEvents Label19 As Label
+    Friend WithEvents txt_FrPagto As TextBox
+    Friend WithEvents btn_FrPagto As Button
+    Friend WithEvents lbl_FrPagto As Label
+    Friend WithEvents txt_Carteira As TextBox
+    Friend WithEvents Label17 As Label
+    Friend WithEvents btn_Carteira As Button
+    Friend WithEvents lbl_Carteira As Label
+    Friend WithEvents btn_Abrir As ToolStripDropDownButton
+    Friend WithEvents btn_Abrir_LancamentoSelecionado As ToolStripMenuItem
+    Friend WithEvents btn_brirCadastroDaEntidadeSelecionada As ToolStripMenuItem
+    Friend WithEvents btn_AbrirHistoricoResumidoDaEntidadeSelecionada As ToolStripMenuItem
+    Friend WithEvents txt_DtEmissao_Inicial As TextBox
+End Class

@@ -1,0 +1,50 @@
+Partial Class frm_Outras_Notas_Dinamico
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txt_DtEmissao_Final As TextBox
+    Friend WithEvents Label12 As Label
+    Friend WithEvents Label13 As Label
+    Friend WithEvents btn_Faturar As ToolStripButton
+    Friend WithEvents mnu_Nota As ContextMenuStrip
+    Friend WithEvents mnu_Nota_TransmitirNFe As ToolStripMenuItem
+    Friend WithEvents pnl_Principal As Panel
+    Friend WithEvents gb_Filtros As GroupBox
+    Friend WithEvents tab_Principal As TabControl
+    Friend WithEvents tab_Notas As TabPage
+    Friend WithEvents dgv_Nota As DataGridView
+    Friend WithEvents btn_Pesquisar As ToolStripButton
+    Friend WithEvents lbl_Serie_NF As Label
+    Friend WithEvents lbl_Codigo_Lancamento_NF As Label
+    Friend WithEvents ToolStripSeparator4 As ToolStripSeparator
+    Friend WithEvents btn_Todos As ToolStripButton
+    Friend WithEvents btn_Nenhum As ToolStripButton
+    Friend WithEvents txt_SerieNF As TextBox
+    Friend WithEvents btn_SerieNF As Button
+    Friend WithEvents lbl_SerieNF As Label
+    Friend WithEvents Label10 As Label
+    Friend WithEvents btn_Imprimir As ToolStripDropDownButton
+    Friend WithEvents btn_Imprimir_Danfe As ToolStripMenuItem
+    Friend WithEvents btn_Imprimir_Nota_Fiscal As ToolStripMenuItem
+    Friend WithEvents X_Exibir_NF_Faturadas As CheckBox
+    Friend WithEvents lbl_Vendedor As Label
+    Friend WithEvents btn_Vendedor As Button
+    Friend WithEvents Label44 As Label
+    Friend WithEvents txt_Vendedor As TextBox
+    Friend WithEvents lbl_Regiao As Label
+    Friend WithEvents btn_Regiao As Button
+    Friend WithEvents Label21 As Label
+    Friend WithEvents txt_Regiao As TextBox
+    Friend WithEvents lbl_NrDanfe_Impressas As Label
+    Friend WithEvents ToolStripSeparator5 As ToolStripSeparator
+    Friend WithEvents btn_Email As ToolStripButton
+    Friend WithEvents X_Exibir_NF_Pendentes As CheckBox
+    Friend WithEvents labelGrupo As Label
+    Friend WithEvents btn_Grupo As Button
+    Friend WithEvents txt_Grupo As TextBox
+    Friend WithEvents lbl_Grupo_Entidade As Label
+    Friend WithEvents btnEnviarEDoc As System.Windows.Forms.ToolStripButton
+    Friend WithEvents lblCarga As Label
+    Friend WithEvents btnCarga As Button
+    Friend WithEvents Label9 As Label
+    Friend WithEvents txtCarga As TextBox
+End Class

@@ -1,0 +1,54 @@
+Partial Class frm_Outras_Notas_Itens
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Panel8 As System.Windows.Forms.Panel
+    Friend WithEvents Panel7 As System.Windows.Forms.Panel
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents lay_Produto As System.Windows.Forms.Panel
+    Friend WithEvents Panel23 As System.Windows.Forms.Panel
+    Friend WithEvents txt_Obra As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Obra As System.Windows.Forms.Button
+    Friend WithEvents lbl_Obra As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents btn_Replicar_Adicoes As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Controle_Exportacao_Item As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Excluir As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents btn_Excluir_Item As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Excluir_Multiplos As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Panel24 As System.Windows.Forms.Panel
+    Friend WithEvents txt_Almoxarifado_Destino As System.Windows.Forms.TextBox
+    Friend WithEvents lab_Almoxarifado_Destino As System.Windows.Forms.Label
+    Friend WithEvents btn_Almoxarifado_Destino As System.Windows.Forms.Button
+    Friend WithEvents lbl_Almoxarifado_Destino As System.Windows.Forms.Label
+    Friend WithEvents btn_Declaracao_Importacao_Item As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Registro_Bloqueado_Edicao As System.Windows.Forms.ToolStripButton
+    Friend WithEvents pnl_QuantidadeReal As System.Windows.Forms.Panel
+    Friend WithEvents txtQuantidadeReal As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_UnidadeQuantidadeReal As System.Windows.Forms.Label
+    Friend WithEvents Label43 As System.Windows.Forms.Label
+    Friend WithEvents pnl_TabelaContabil As System.Windows.Forms.Panel
+    Friend WithEvents txt_TabelaContabil As System.Windows.Forms.TextBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents btn_TabelaContabil As System.Windows.Forms.Button
+    Friend WithEvents lbl_TabelaContabil As System.Windows.Forms.Label
+    Friend WithEvents btnDetalhamentoSuspensaoImpostos As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnlAliquotaSenar As System.Windows.Forms.Panel
+    Friend WithEvents txtAliquotaSenar As System.Windows.Forms.TextBox
+    Friend WithEvents labAliquotaSenar As System.Windows.Forms.Label
+    Friend WithEvents layAliquotaIcmsStRetido As Panel
+    Friend WithEvents txtAliquotaICMSStRetido As TextBox
+    Friend WithEvents Label17 As Label
+    Friend WithEvents payBaseIcmsRetido As Panel
+    Friend WithEvents txtValorBaseICMSSubstRetido As TextBox
+    Friend WithEvents Label27 As Label
+    Friend WithEvents payICMSSubstRetido As Panel
+    Friend WithEvents txtValorICMSSubstRetido As TextBox
+    Friend WithEvents Label28 As Label
+    Friend WithEvents CD_ITEM As DataGridViewTextBoxColumn
+    Friend WithEvents CD_MATERIAL As DataGridViewTextBoxColumn
+End Class

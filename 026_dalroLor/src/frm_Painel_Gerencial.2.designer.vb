@@ -1,0 +1,50 @@
+Partial Class frm_Painel_Gerencial
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents gb_Filtro As GroupBox
+    Friend WithEvents txt_DtInicial As TextBox
+    Friend WithEvents Label5 As Label
+    Friend WithEvents nav_Bar As BindingNavigator
+    Friend WithEvents btn_Ajuda As ToolStripButton
+    Friend WithEvents btn_Executar As ToolStripButton
+    Friend WithEvents btn_Limpar As ToolStripButton
+    Friend WithEvents separador1 As ToolStripSeparator
+    Friend WithEvents btn_Sair As ToolStripButton
+    Friend WithEvents separador4 As ToolStripSeparator
+    Friend WithEvents Label1 As Label
+    Friend WithEvents txt_DtFinal As TextBox
+    Friend WithEvents txt_Filial As TextBox
+    Friend WithEvents Label3 As Label
+    Friend WithEvents txt_Empresa As TextBox
+    Friend WithEvents Label2 As Label
+    Friend WithEvents lbl_Filial As Label
+    Friend WithEvents btn_Filial As Button
+    Friend WithEvents lbl_Empresa As Label
+    Friend WithEvents btn_Empresa As Button
+    Friend WithEvents tab_Principal As TabControl
+    Friend WithEvents lbl_SubGrupo As Label
+    Friend WithEvents lbl_Grupo As Label
+    Friend WithEvents label_subgrupo As Label
+    Friend WithEvents txt_SubGrupo As TextBox
+    Friend WithEvents txt_Grupo As TextBox
+    Friend WithEvents label_Grupo As Label
+    Friend WithEvents btn_SubGrupo As Button
+    Friend WithEvents btn_Grupo As Button
+    Friend WithEvents btn_Produto As Button
+    Friend WithEvents lbl_Produto As Label
+    Friend WithEvents lab_Produto As Label
+    Friend WithEvents txt_Produto As TextBox
+    Friend WithEvents btn_TipoItem As Button
+    Friend WithEvents lbl_TipoItem As Label
+    Friend WithEvents Lab_TipoItem As Label
+    Friend WithEvents txt_TipoItem As TextBox
+    Friend WithEvents btn_Serie As Button
+    Friend WithEvents lbl_Serie As Label
+    Friend WithEvents label_serie As Label
+    Friend WithEvents txt_Serie As TextBox
+    Friend WithEvents btn_Vendedor As Button
+    Friend WithEvents lbl_Vendedor As Label
+    Friend WithEvents label_vendedor As Label
+    Friend WithEvents txt_Vendedor As TextBox
+    Friend WithEvents btn_Imprimir As ToolStripDropDownButton
+End Class

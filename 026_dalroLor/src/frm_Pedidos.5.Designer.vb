@@ -1,0 +1,49 @@
+Partial Class frm_Pedidos
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txt_NrOrdemCompra As System.Windows.Forms.TextBox
+    Friend WithEvents lab_NrOrdemCompra As System.Windows.Forms.Label
+    Friend WithEvents Panel15 As System.Windows.Forms.Panel
+    Friend WithEvents txt_Classifcacao As System.Windows.Forms.TextBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Panel16 As System.Windows.Forms.Panel
+    Friend WithEvents txt_Validade As System.Windows.Forms.TextBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Panel17 As System.Windows.Forms.Panel
+    Friend WithEvents txt_Impostos As System.Windows.Forms.TextBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Panel18 As System.Windows.Forms.Panel
+    Friend WithEvents txt_Atencao As System.Windows.Forms.TextBox
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents Panel19 As System.Windows.Forms.Panel
+    Friend WithEvents txt_HrEntrega As System.Windows.Forms.TextBox
+    Friend WithEvents Label38 As System.Windows.Forms.Label
+    Friend WithEvents Panel20 As System.Windows.Forms.Panel
+    Friend WithEvents txt_NrOrdem As System.Windows.Forms.TextBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Panel21 As System.Windows.Forms.Panel
+    Friend WithEvents txt_Frete As System.Windows.Forms.TextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents btn_Frete As System.Windows.Forms.Button
+    Friend WithEvents lbl_Frete As System.Windows.Forms.Label
+    Friend WithEvents Panel22 As System.Windows.Forms.Panel
+    Friend WithEvents txt_Transportador As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Transportador As System.Windows.Forms.Label
+    Friend WithEvents btn_Transportador As System.Windows.Forms.Button
+    Friend WithEvents Panel23 As System.Windows.Forms.Panel
+    Friend WithEvents txt_Veiculo As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Veiculo As System.Windows.Forms.Label
+    Friend WithEvents btn_Veiculo As System.Windows.Forms.Button
+    Friend WithEvents Panel24 As System.Windows.Forms.Panel
+    Friend WithEvents txt_Transportador_Redespacho As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Transportador_Redespacho As System.Windows.Forms.Label
+    Friend WithEvents btn_Transportador_Redespacho As System.Windows.Forms.Button
+    Friend WithEvents Label45 As System.Windows.Forms.Label
+    Friend WithEvents Panel25 As System.Windows.Forms.Panel
+    Friend WithEvents txt_VlFrete As System.Windows.Forms.TextBox
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents Panel26 As System.Windows.Forms.Panel
+    Friend WithEvents txt_VlDesconto As System.Windows.Forms.TextBox
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents Panel27 As System.Windows.Forms.Panel
+End Class

@@ -1,0 +1,49 @@
+Partial Class frm_Pedidos
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lbl_PrDesconto_Cascata As System.Windows.Forms.Label
+    Friend WithEvents btn_Rastreamento As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Vl_TotalSemTroca As System.Windows.Forms.Label
+    Friend WithEvents pnl_Tabela_Preco As System.Windows.Forms.Panel
+    Friend WithEvents txt_Tabela_Preco As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Tabela_Preco As System.Windows.Forms.Button
+    Friend WithEvents lbl_Tabela_Preco As System.Windows.Forms.Label
+    Friend WithEvents lkb_Filial As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkb_Carteira As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkb_Moeda As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkb_Indicador_Venda As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkb_Tipo_Pedido As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkb_Transportador As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkb_Obra As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkb_Tabela_Preco As System.Windows.Forms.LinkLabel
+    Friend WithEvents lkb_Veiculo As System.Windows.Forms.LinkLabel
+    Friend WithEvents btn_Mensagens As System.Windows.Forms.Button
+    Friend WithEvents lbl_Obs As System.Windows.Forms.Label
+    Friend WithEvents btnClassificarLotes As System.Windows.Forms.ToolStripButton
+    Friend WithEvents pnlValorFreteFob As System.Windows.Forms.Panel
+    Friend WithEvents txtValorFreteFOB As System.Windows.Forms.TextBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents lkb_Vendedor As System.Windows.Forms.LinkLabel
+    Friend WithEvents lbkSaldoVendedor As System.Windows.Forms.Label
+    Friend WithEvents lbVlFcpSt As System.Windows.Forms.Label
+    Friend WithEvents edVlFcpSt As System.Windows.Forms.TextBox
+    Friend WithEvents btnFormasMultiplasPagamento As System.Windows.Forms.Button
+    Friend WithEvents DadosRastreamentoToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents pnlEnderecoEntrega As Panel
+    Friend WithEvents txtEnderecoEntrega As TextBox
+    Friend WithEvents btnEnderecoEntrega As Button
+    Friend WithEvents lblEnderecoEntrega As Label
+    Friend WithEvents Label50 As Label
+    Friend WithEvents Panel9 As Panel
+    Friend WithEvents txtUltimaClassificacao As TextBox
+    Friend WithEvents Label17 As Label
+    Friend WithEvents pnlEntidadeIntermediador As Panel
+    Friend WithEvents txtEntidadeIntermediador As TextBox
+    Friend WithEvents btnEntidadeIntermediador As Button
+    Friend WithEvents lblEntidadeIntermediador As Label
+    Friend WithEvents Label54 As Label
+    Friend WithEvents pnlIntermediadorPagador As Panel
+    Friend WithEvents txtIntermediadorPagador As TextBox
+    Friend WithEvents btnIntermediadorPagador As Button
+End Class

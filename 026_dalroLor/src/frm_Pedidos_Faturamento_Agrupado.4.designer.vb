@@ -1,0 +1,50 @@
+Partial Class frm_Pedidos_Faturamento_Agrupado
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lbl_Serie_NF As System.Windows.Forms.Label
+    Friend WithEvents btn_Pesquisar As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents btn_Pesquisar_Pedidos As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Pesquisar_NotasFiscaisDeVendaPendentes As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_NFE As System.Windows.Forms.ToolStripButton
+    Friend WithEvents mnu_Nota As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnu_Nota_TransmitirNFe As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents gb_Filtros As System.Windows.Forms.GroupBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Agrupar As System.Windows.Forms.ComboBox
+    Friend WithEvents txt_Carga As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents btn_Carga As System.Windows.Forms.Button
+    Friend WithEvents lbl_Carga As System.Windows.Forms.Label
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Pesquisar_NotasFiscais_Autorizadas As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents txt_SerieNF As System.Windows.Forms.TextBox
+    Friend WithEvents btn_SerieNF As System.Windows.Forms.Button
+    Friend WithEvents lbl_SerieNF As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents dgv_Nota As System.Windows.Forms.DataGridView
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents dgv_Pedidos As System.Windows.Forms.DataGridView
+    Friend WithEvents gb_Dados_Opccionais As System.Windows.Forms.GroupBox
+    Friend WithEvents txt_DtSaida As System.Windows.Forms.TextBox
+    Friend WithEvents lab_DtSaida As System.Windows.Forms.Label
+    Friend WithEvents lab_Hora_Saida As System.Windows.Forms.Label
+    Friend WithEvents txt_Hora_Saida As System.Windows.Forms.TextBox
+    Friend WithEvents txt_OBS As System.Windows.Forms.TextBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Email As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Imprimir As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents btn_Imprimir_Danfe As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Imprimir_Termo_Entrega As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Impressao_Coletiva_Boleto As System.Windows.Forms.ToolStripButton
+    Friend WithEvents X_IMPRIMIR As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents DS_CARTEIRA_NOTA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_FORMA_PAGAMENTO_NOTA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_DOCUMENTO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_ESPECIE_NF As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DT_EMISSAO_NOTA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_CLIENTE_NOTA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_CLIENTE_NOTA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_STATUS_NFE_RETORNO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_STATUS_NFE_RETORNO As System.Windows.Forms.DataGridViewTextBoxColumn
+End Class

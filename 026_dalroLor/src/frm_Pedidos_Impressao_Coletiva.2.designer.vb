@@ -1,0 +1,55 @@
+Partial Class frm_Pedidos_Impressao_Coletiva
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents BindingNavigatorCountItem As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents BindingNavigatorMoveFirstItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorMovePreviousItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BindingNavigatorPositionItem As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents BindingNavigatorSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BindingNavigatorMoveNextItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorMoveLastItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents nav_Bar As System.Windows.Forms.BindingNavigator
+    Friend WithEvents ToolStripLabel1 As ToolStripLabel
+    Friend WithEvents btn_Ajuda As ToolStripButton
+    Friend WithEvents btn_Pesquisar As ToolStripButton
+    Friend WithEvents btn_Limpar As ToolStripButton
+    Friend WithEvents separador1 As ToolStripSeparator
+    Friend WithEvents ToolStripButton1 As ToolStripButton
+    Friend WithEvents ToolStripButton2 As ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+    Friend WithEvents ToolStripTextBox1 As ToolStripTextBox
+    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
+    Friend WithEvents ToolStripButton3 As ToolStripButton
+    Friend WithEvents ToolStripButton4 As ToolStripButton
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents btn_Sair As ToolStripButton
+    Friend WithEvents gb_Filtro As GroupBox
+    Friend WithEvents lbl_Entidade As Label
+    Friend WithEvents btn_Entidade As Button
+    Friend WithEvents Label8 As Label
+    Friend WithEvents txt_Entidade As TextBox
+    Friend WithEvents lbl_Filial As Label
+    Friend WithEvents btn_Filial As Button
+    Friend WithEvents Label4 As Label
+    Friend WithEvents txt_Filial As TextBox
+    Friend WithEvents txt_VlInicial As TextBox
+    Friend WithEvents txt_VlFinal As TextBox
+    Friend WithEvents Label1 As Label
+    Friend WithEvents Label2 As Label
+    Friend WithEvents pnl_Titulos As Panel
+    Friend WithEvents tab_Pedidos As TabPage
+    Friend WithEvents tab_Titulos As TabControl
+    Friend WithEvents ToolStripSeparator4 As ToolStripSeparator
+    Friend WithEvents btn_Todos As ToolStripButton
+    Friend WithEvents btn_Nenhum As ToolStripButton
+    Friend WithEvents lbl_Carteira As Label
+    Friend WithEvents btn_Carteira As Button
+    Friend WithEvents Label17 As Label
+    Friend WithEvents txt_Carteira As TextBox
+    Friend WithEvents dgv_Pedidos As DataGridView
+    Friend WithEvents txt_DtInicial_Emissao As TextBox
+    Friend WithEvents txt_DtFinal_Emissao As TextBox
+    Friend WithEvents Label10 As Label
+End Class

@@ -1,0 +1,57 @@
+Partial Class frm_Pedidos_Parcelas
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ed_VlTotal As System.Windows.Forms.TextBox
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
+    Friend WithEvents st_Status As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents dgv_Detalhamento As System.Windows.Forms.DataGridView
+    Friend WithEvents NR_PARCELA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DT_VENCIMENTO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_PARCELA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Nav_Bar As System.Windows.Forms.BindingNavigator
+    Friend WithEvents BindingNavigatorCountItem As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents btn_Novo As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Editar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Excluir As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Imprimir As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Salvar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Cancelar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Ajuda As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Informacao As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Sair As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_GerarParcelas As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorMoveFirstItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorMovePreviousItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BindingNavigatorPositionItem As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents BindingNavigatorSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BindingNavigatorMoveNextItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorMoveLastItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents lab_FrPagto As System.Windows.Forms.Label
+    Friend WithEvents lab_Carteira As System.Windows.Forms.Label
+    Friend WithEvents ed_FrPagto As System.Windows.Forms.TextBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents ed_Carteira As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents ed_Usuario As System.Windows.Forms.TextBox
+    Friend WithEvents ed_Pedido As System.Windows.Forms.TextBox
+    Friend WithEvents ed_DtEmissao As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents lab_Cliente As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents ed_Cliente As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents txt_DtVencimento As System.Windows.Forms.TextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents txt_VlParcela As System.Windows.Forms.TextBox
+End Class

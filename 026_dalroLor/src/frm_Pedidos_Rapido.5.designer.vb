@@ -1,0 +1,50 @@
+Partial Class frm_Pedidos_Rapido
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lbl_Status As System.Windows.Forms.Label
+    Friend WithEvents ed_Status As System.Windows.Forms.TextBox
+    Friend WithEvents txt_Cliente As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Cliente As System.Windows.Forms.Button
+    Friend WithEvents lbl_Cliente As System.Windows.Forms.Label
+    Friend WithEvents txt_DtCarregamento As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents btn_Imprimir As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents btn_ImprimirPedido As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ImprimirRomaneioToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_ImprimirRomaneio As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Detalhamento_Parcelas As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ed_Filial As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Filial As System.Windows.Forms.Button
+    Friend WithEvents lbl_Filial As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents ed_Vl_Desconto_Produto As System.Windows.Forms.TextBox
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Detalhamento_OrdemDeProducao As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Fracionamento As System.Windows.Forms.ToolStripButton
+    Friend WithEvents lbl_Frete As System.Windows.Forms.Label
+    Friend WithEvents btn_Frete As System.Windows.Forms.Button
+    Friend WithEvents txt_Frete As System.Windows.Forms.TextBox
+    Friend WithEvents btn_ImpressaoColetiva As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents txt_Transportador As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Transportador As System.Windows.Forms.Button
+    Friend WithEvents lbl_Transportador As System.Windows.Forms.Label
+    Friend WithEvents txt_NrOrdemCompra As System.Windows.Forms.TextBox
+    Friend WithEvents lab_NrOrdemCompra As System.Windows.Forms.Label
+    Friend WithEvents ed_VlICMS As System.Windows.Forms.TextBox
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents ed_VlIPI As System.Windows.Forms.TextBox
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents ed_VlICMS_Subst As System.Windows.Forms.TextBox
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents ed_VlBase_ICMS As System.Windows.Forms.TextBox
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents ed_VlBase_ICMS_Subst As System.Windows.Forms.TextBox
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents ed_VlProdutos As System.Windows.Forms.TextBox
+    Friend WithEvents txt_Transportador_Redespacho As System.Windows.Forms.TextBox
+    Friend WithEvents Label45 As System.Windows.Forms.Label
+    Friend WithEvents btn_Transportador_Redespacho As System.Windows.Forms.Button
+    Friend WithEvents lbl_Transportador_Redespacho As System.Windows.Forms.Label
+    Friend WithEvents txt_Classifcacao As System.Windows.Forms.TextBox
+End Class

@@ -1,0 +1,51 @@
+Partial Class frm_Pedidos_Servicos
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txt_Vendedor As TextBox
+    Friend WithEvents lbl_Unidade As Label
+    Friend WithEvents txt_OBS As TextBox
+    Friend WithEvents Label24 As Label
+    Friend WithEvents txt_AliquotaCSLL As TextBox
+    Friend WithEvents lab_AliquotaCSLL As Label
+    Friend WithEvents txt_AliquotaINSS As TextBox
+    Friend WithEvents lab_AliquotaINSS As Label
+    Friend WithEvents txt_AliquotaIRRF As TextBox
+    Friend WithEvents lab_AliquotaIRRF As Label
+    Friend WithEvents txt_AliquotaISS As TextBox
+    Friend WithEvents lab_ISS As Label
+    Friend WithEvents Label13 As Label
+    Friend WithEvents ed_TotalVlCSLL As TextBox
+    Friend WithEvents lkb_Servico As LinkLabel
+    Friend WithEvents lkb_Vendedor As LinkLabel
+    Friend WithEvents lkb_CME As LinkLabel
+    Friend WithEvents btn_Historico_Alteracoes As ToolStripButton
+    Friend WithEvents lbl_Tabela_Preco_Nome As Label
+    Friend WithEvents lbl_Tabela_Preco As Label
+    Friend WithEvents btn_TabelaPreco As Button
+    Friend WithEvents pnl_Principal As Panel
+    Friend WithEvents stb_Usuarios As StatusStrip
+    Friend WithEvents ed_DtCadastro As ToolStripStatusLabel
+    Friend WithEvents lbl_DtCadastro As ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Cadastro As ToolStripStatusLabel
+    Friend WithEvents lbl_Usuario As ToolStripStatusLabel
+    Friend WithEvents ed_DtAtualizacao As ToolStripStatusLabel
+    Friend WithEvents lbl_DtAtualizacao As ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Atualizou As ToolStripStatusLabel
+    Friend WithEvents lbl_UsuarioAt As ToolStripStatusLabel
+    Friend WithEvents Label33 As Label
+    Friend WithEvents dgv_Detalhamento As DataGridView
+    Friend WithEvents lab_Motivo_VlUnitario As Label
+    Friend WithEvents txt_Motivo_VlUnitario As TextBox
+    Friend WithEvents lbl_NrAltura As Label
+    Friend WithEvents lbl_NrLargura As Label
+    Friend WithEvents lbl_NrMetro_Quadrado As Label
+    Friend WithEvents lbl_NrMetro_Quadrado_Calculado As Label
+    Friend WithEvents txt_VlUnitario_Moeda As TextBox
+    Friend WithEvents lab_VlUnitario_Moeda As Label
+    Friend WithEvents ed_VlTotal_Moeda As TextBox
+    Friend WithEvents lab_VlTotal_Moeda As Label
+    Friend WithEvents txt_obra As TextBox
+    Friend WithEvents btn_obra As Button
+    Friend WithEvents lbl_obra As Label
+    Friend WithEvents Label40 As Label
+End Class

@@ -1,0 +1,52 @@
+Partial Class frm_Pedidos_Troca_Item
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents BindingNavigatorCountItem As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents BindingNavigatorMoveFirstItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorMovePreviousItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BindingNavigatorPositionItem As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents BindingNavigatorSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BindingNavigatorMoveNextItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorMoveLastItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents nav_Bar As System.Windows.Forms.BindingNavigator
+    Friend WithEvents ToolStripLabel1 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents btn_Ajuda As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Pesquisar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Limpar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButton1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripTextBox1 As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButton3 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton4 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Sair As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Executar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents txt_PrReducaoST As System.Windows.Forms.TextBox
+    Friend WithEvents ed_AliquotaICMS_ST As System.Windows.Forms.TextBox
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents ed_PrMargem_ST As System.Windows.Forms.TextBox
+    Friend WithEvents txt_CME As System.Windows.Forms.TextBox
+    Friend WithEvents btn_CME As System.Windows.Forms.Button
+    Friend WithEvents lbl_CME As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents ed_Item As System.Windows.Forms.TextBox
+    Friend WithEvents txt_AliquotaIPI As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents txt_Produto As System.Windows.Forms.TextBox
+    Friend WithEvents txt_PrReducao As System.Windows.Forms.TextBox
+    Friend WithEvents txt_Aliquota_ICMS As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Produto As System.Windows.Forms.Button
+    Friend WithEvents lab_Aliquota_ICMS As System.Windows.Forms.Label
+    Friend WithEvents lbl_Produto As System.Windows.Forms.Label
+    Friend WithEvents txt_NrQuantidade As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents ed_VlUnitario As System.Windows.Forms.TextBox
+End Class

@@ -1,0 +1,57 @@
+Partial Class frm_PesqMateriais_Gravar_Itens
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents pnl_Filtros_Pesquisa As System.Windows.Forms.Panel
+    Friend WithEvents txt_Texto As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Metodo As System.Windows.Forms.ComboBox
+    Friend WithEvents cmb_Campos As System.Windows.Forms.ComboBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents Nav_Bar As System.Windows.Forms.BindingNavigator
+    Friend WithEvents BindingNavigatorCountItem As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents btn_Ajuda As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_MultiSelecao As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BindingNavigatorMoveFirstItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorMovePreviousItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BindingNavigatorPositionItem As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents BindingNavigatorSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BindingNavigatorMoveNextItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorMoveLastItem As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Sair As System.Windows.Forms.ToolStripButton
+    Friend WithEvents sta_Info As System.Windows.Forms.StatusStrip
+    Friend WithEvents st_Pesquisa As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents btn_Informacao As System.Windows.Forms.ToolStripButton
+    Friend WithEvents pnl_Estoque As System.Windows.Forms.Panel
+    Friend WithEvents dgv_Pesquisa As System.Windows.Forms.DataGridView
+    Friend WithEvents tab_Principal As System.Windows.Forms.TabControl
+    Friend WithEvents tab_Estoque_Filial As System.Windows.Forms.TabPage
+    Friend WithEvents dgv_Estoque As System.Windows.Forms.DataGridView
+    Friend WithEvents btn_Salvar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tab_Almoxarifado As System.Windows.Forms.TabPage
+    Friend WithEvents dgv_Almoxarifado As System.Windows.Forms.DataGridView
+    Friend WithEvents CD_ALMOXARIFADO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_ALMOXARIFADO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_ESTOQUE_ALMOXARIFADO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents btn_Pesquisar As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents btn_Pesquisar_Normal As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Pesquisar_Promocao As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tab_VlVenda_Indice_Pagamento As System.Windows.Forms.TabPage
+    Friend WithEvents dgv_VlVenda_Indice_Pagamento As System.Windows.Forms.DataGridView
+    Friend WithEvents CD_MATERIAL_INDICE As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_MATERIAL_INDICE As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_VENDA_INDICE As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_FORMA_PAGAMENTO_INDICE As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_FORMA_PAGAMENTO_INDICE As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents PR_INDICE_VENDA_INDICE As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_VENDA_CALCULADO_INDICE As DataGridViewTextBoxColumn
+    Friend WithEvents tab_Agregados As TabPage
+    Friend WithEvents tab_Genericos As TabPage
+    Friend WithEvents dgv_Agregados As DataGridView
+    Friend WithEvents CD_FILIAL_AGREGADO As DataGridViewTextBoxColumn
+    Friend WithEvents DS_FILIAL_AGREGADO As DataGridViewTextBoxColumn
+End Class

@@ -1,0 +1,4 @@
+Partial Class frm_Pre_Calculo_Importacao
+    Inherits System.Windows.Forms.Form
+
+End Class

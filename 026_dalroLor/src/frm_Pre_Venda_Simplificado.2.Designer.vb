@@ -1,0 +1,51 @@
+Partial Class frm_Pre_Venda_Simplificado
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btn_Imprimir As ToolStripButton
+    Friend WithEvents Label3 As Label
+    Friend WithEvents ed_VlDesconto_Itens As TextBox
+    Friend WithEvents Label28 As Label
+    Friend WithEvents ed_VlProdutos As TextBox
+    Friend WithEvents stb_Usuarios As StatusStrip
+    Friend WithEvents ed_DtCadastro As ToolStripStatusLabel
+    Friend WithEvents lbl_DtCadastro As ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Cadastro As ToolStripStatusLabel
+    Friend WithEvents lbl_Usuario As ToolStripStatusLabel
+    Friend WithEvents ed_DtAtualizacao As ToolStripStatusLabel
+    Friend WithEvents lbl_DtAtualizacao As ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Atualizou As ToolStripStatusLabel
+    Friend WithEvents lbl_UsuarioAt As ToolStripStatusLabel
+    Friend WithEvents txt_Codigo As TextBox
+    Friend WithEvents lbl_Cod As Label
+    Friend WithEvents btn_Historico_Alteracoes As ToolStripButton
+    Friend WithEvents btn_Copiar As ToolStripButton
+    Friend WithEvents Label30 As Label
+    Friend WithEvents txt_VlDesconto As TextBox
+    Friend WithEvents Label4 As Label
+    Friend WithEvents ed_VlTotal_Descontos As TextBox
+    Friend WithEvents dgv_Detalhamento As DataGridView
+    Friend WithEvents pnl_Produtos As Panel
+    Friend WithEvents lbl_Tabela_Preco_Nome As Label
+    Friend WithEvents lbl_Tabela_Preco As Label
+    Friend WithEvents lab_PrDesconto_Item As System.Windows.Forms.Label
+    Friend WithEvents txt_PrDesconto_Item As System.Windows.Forms.TextBox
+    Friend WithEvents lab_VlDesconto_Item As System.Windows.Forms.Label
+    Friend WithEvents txt_VlDesconto_Item As System.Windows.Forms.TextBox
+    Friend WithEvents txt_Motivo_VlUnitario As System.Windows.Forms.TextBox
+    Friend WithEvents lab_Motivo_VlUnitario As System.Windows.Forms.Label
+    Friend WithEvents lbl_Estoque As Label
+    Friend WithEvents lbl_ID As Label
+    Friend WithEvents ed_Item As TextBox
+    Friend WithEvents Label6 As Label
+    Friend WithEvents txt_Produto As TextBox
+    Friend WithEvents btn_Produto As Button
+    Friend WithEvents lbl_Produto As Label
+    Friend WithEvents txt_NrQuantidade As TextBox
+    Friend WithEvents Label8 As Label
+    Friend WithEvents txt_VlUnitario As TextBox
+    Friend WithEvents Label9 As Label
+    Friend WithEvents Label10 As Label
+    Friend WithEvents ed_VlTotal As TextBox
+    Friend WithEvents lbl_Unidade As Label
+    Friend WithEvents CD_ITEM As DataGridViewTextBoxColumn
+End Class

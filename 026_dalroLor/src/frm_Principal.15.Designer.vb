@@ -1,0 +1,36 @@
+Partial Class frm_Principal
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mnu_Faturamento_Relatorios_Cupom_Fiscal_Menor_Preco As ToolStripMenuItem
+    Friend WithEvents mnu_Faturamento_Relatorios_Cupom_Fiscal_Maior_Preco As ToolStripMenuItem
+    Friend WithEvents mnu_Faturamento_Relatorios_Cupom_Fiscal_Visitas As ToolStripMenuItem
+    Friend WithEvents mnu_Faturamento_Relatorios_Cupom_Fiscal_Peso As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Contabeis_Custos As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Contabeis_Balancete As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Contabeis_Custos_CentroDeCustos As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Contabeis_Custos_ContaGerencial As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Contabeis_Custos_MapaGerencial As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Contabeis_Balancete_Conta As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Contabeis_Balancete_Mensal As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Fiscais_Entradas As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Fiscais_Entradas_Documento As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Fiscais_Entradas_DocumentoDetalhado As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Fiscais_Entradas_DocumentoNatureza As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Fiscais_Entradas_DataProduto As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Fiscais_Entradas_Data As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Fiscais_Entradas_Entidade As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Fiscais_Entradas_CFOP As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Fiscais_Entradas_CFOPProduto As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Fiscais_Entradas_Cidade As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Fiscais_Entradas_DIPJEntidade As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Fiscais_Entradas_DIPJProduto As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Fiscais_Saidas As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Fiscais_Saidas_Documento As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Fiscais_Saidas_DocumentoDetalhado As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Fiscais_Saidas_DocumentoNatureza As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Fiscais_Saidas_DataProduto As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Fiscais_Saidas_Data As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Fiscais_Saidas_Entidade As ToolStripMenuItem
+
+
+End Class

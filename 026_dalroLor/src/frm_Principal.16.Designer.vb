@@ -1,0 +1,36 @@
+Partial Class frm_Principal
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mnu_Contabilidade_Relatorios_Fiscais_Saidas_CFOP As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Fiscais_Saidas_CFOPProduto As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Fiscais_Saidas_Cidade As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Fiscais_Saidas_DIPJEntidade As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Fiscais_Saidas_DIPJProduto As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Fiscais_Entradas_Saidas As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Fiscais_Entradas_Saidas_Documento As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Fiscais_Entradas_Saidas_DocumentoDetalhado As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Fiscais_Entradas_Saidas_DocumentoNatureza As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Fiscais_Entradas_Saidas_DataProduto As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Fiscais_Entradas_Saidas_Data As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Fiscais_Entradas_Saidas_Entidade As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Fiscais_Entradas_Saidas_CFOP As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Fiscais_Entradas_Saidas_CFOPProduto As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Fiscais_Entradas_Saidas_Cidade As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Fiscais_Entradas_Saidas_DIPJPEntidade As ToolStripMenuItem
+    Friend WithEvents mnu_Contabilidade_Relatorios_Fiscais_Entradas_Saidas_DIPJProduto As ToolStripMenuItem
+    Friend WithEvents mnu_Compras_Relatorios_Compras As ToolStripMenuItem
+    Friend WithEvents mnu_Compras_Relatorios_Compras_Produto As ToolStripMenuItem
+    Friend WithEvents mnu_Compras_Relatorios_Compras_DataEntradaProduto As ToolStripMenuItem
+    Friend WithEvents mnu_Compras_Relatorios_Compras_Margem As ToolStripMenuItem
+    Friend WithEvents mnu_Compras_Relatorios_Compras_Fornecedor As ToolStripMenuItem
+    Friend WithEvents mnu_Compras_Relatorios_Compras_Documento As ToolStripMenuItem
+    Friend WithEvents mnu_Compras_Relatorios_Compras_CFOP As ToolStripMenuItem
+    Friend WithEvents mnu_Compras_Relatorios_Compras_Filial As ToolStripMenuItem
+    Friend WithEvents Grupomnu_Compras_Relatorios_Compras_ As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem5 As ToolStripMenuItem
+    Friend WithEvents mnu_Compras_Relatorios_Solicitacao As ToolStripMenuItem
+    Friend WithEvents mnu_Compras_Relatorios_Cotacao As ToolStripMenuItem
+    Friend WithEvents mnu_Compras_Relatorios_OrdemDeCompra As ToolStripMenuItem
+    Friend WithEvents mnu_Compras_Relatorios_Outras_Entradas As ToolStripMenuItem
+    Friend WithEvents mnu_Compras_Relatorios_Outras_Entradas_Produto As ToolStripMenuItem
+End Class

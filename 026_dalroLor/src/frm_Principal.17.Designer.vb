@@ -1,0 +1,39 @@
+Partial Class frm_Principal
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mnu_Compras_Relatorios_ImpostosRetidos_Fornecedor As ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Relatorios_ContasAReceber As ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Relatorios_ContasAReceberJuros As ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Relatorios_ContasAReceberPosicao As ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Relatorios_ContasAPagar As ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Relatorios_ContasAPagarPosicao As ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Relatorios_FluxoDeCaixaPrevisto As ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Relatorios_FluxoDeCaixaRealizado As ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Relatorios_ExtratoContaCorrente As ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Relatorios_Pagamentos As ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Relatorios_Recebimentos As ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Relatorios_Projecoes As ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Relatorios_ChequesEmitidos As ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Relatorios_ChequesRecebidos As ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Relatorios_ChequesRecebidos_DataDeLancamento As ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Relatorios_ChequesRecebidos_Entidade As ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Relatorios_BalanceteGerencial As ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Relatorios_BalanceteGerencialEmpresa As ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Relatorios_ChequesRecebidos_Data As ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Relatorios_ChequesEmitidos_DataDeLancamento As ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Relatorios_ChequesEmitidos_Entidade As ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Relatorios_ChequesEmitidos_DataDeBomPara As ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Relatorios_ContasAReceber_Cliente As ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Relatorios_ContasAReceber_Carteira As ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Relatorios_ContasAReceber_FormaDePagamento As ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Relatorios_ContasAReceber_Vendedor As ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Relatorios_ContasAReceber_DataDeVencimento As ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Relatorios_ContasAReceberJuros_Cliente As ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Relatorios_ContasAReceberPosicao_Cliente As ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Relatorios_ContasAReceberPosicao_DataDeVencimento As ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Relatorios_ContasAReceberPosicao_DataDeEmissao As ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Relatorios_ContasAPagar_Fornecedor As ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Relatorios_ContasAPagar_DataDeVencimento As ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Relatorios_ContasAPagarPosicao_Fornecedor As ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Relatorios_ContasAPagarPosicao_DataDeVencimento As ToolStripMenuItem
+End Class

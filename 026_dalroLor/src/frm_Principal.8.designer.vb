@@ -1,0 +1,52 @@
+Partial Class frm_Principal
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents st_Status As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents sta_Menu As System.Windows.Forms.StatusStrip
+    Friend WithEvents menu As System.Windows.Forms.MenuStrip
+    Friend WithEvents mnu_Faturamento As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Faturamento_Cadastros As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Faturamento_Cadastros_Regiao As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Estoque As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Compras As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Administracao As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents img_Menus As System.Windows.Forms.ImageList
+    Friend WithEvents menu_Suspenso As System.Windows.Forms.ToolStrip
+    Friend WithEvents btn_Vendas As System.Windows.Forms.ToolStripButton
+    Friend WithEvents st_Empresa As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents st_Usuario As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents st_Versao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ErrorProvider As System.Windows.Forms.ErrorProvider
+    Friend WithEvents mnu_Financeiro_Cadastros As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Cadastros_Carteira As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Cadastros_FrPagto As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_GerenciadorEmpresa As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_GerenciadorEmpresa_CadEmpresa As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_GerenciadorEmpresa_CadFilial As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Compras_NotaFiscal_Entrada As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Faturamento_Cadastros_Clientes As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnClientes As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Fornecedores As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Compras As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Loading As MRG.Controls.UI.LoadingCircleToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Contas_APagar As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_ContasReceber As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Tesouraria As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LançamentosDiáriosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TransferênciasEntreContasToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Cheques_Recebidos As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Cheques_Recebidos_Cadastrar As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Cheques_Recebidos_Baixar As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Cheques_Emitidos As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Cheques_Emitidos_Cadastrar As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Cheques_Emitidos_Baixar As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Faturamento_Orcamentos As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Faturamento_Notas_Faturamento1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Faturamento_OutrasNotas As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Faturamento_Relatorios As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Importacoes As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Financeiro_Relatorios As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Estoque_Cadastros As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Estoque_Cadastros_Fornecedor As System.Windows.Forms.ToolStripMenuItem
+End Class

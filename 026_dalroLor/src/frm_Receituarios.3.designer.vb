@@ -1,0 +1,4 @@
+Partial Class frm_Receituarios
+    Inherits System.Windows.Forms.Form
+
+End Class

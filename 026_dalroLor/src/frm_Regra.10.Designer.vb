@@ -1,0 +1,4 @@
+Partial Class frm_Regra
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,57 @@
+Partial Class frm_Rel_Armamentos_Mapas_Entrada_E_Saida
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lab_data_final As System.Windows.Forms.Label
+    Friend WithEvents lab_data_inicial As System.Windows.Forms.Label
+    Friend WithEvents cmb_modelo As System.Windows.Forms.ComboBox
+    Friend WithEvents lab_modelo As System.Windows.Forms.Label
+    Friend WithEvents cmb_layout As System.Windows.Forms.ComboBox
+    Friend WithEvents lab_layout As System.Windows.Forms.Label
+    Friend WithEvents cmb_relatorio As System.Windows.Forms.ComboBox
+    Friend WithEvents lab_relatorio As System.Windows.Forms.Label
+    Friend WithEvents bar_Menu As System.Windows.Forms.ToolStrip
+    Friend WithEvents btn_Executar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Sair As System.Windows.Forms.ToolStripButton
+    Friend WithEvents lbl_empresa As Label
+    Friend WithEvents btn_empresa As Button
+    Friend WithEvents lab_empresa As Label
+    Friend WithEvents field_empresa As TextBox
+    Friend WithEvents lbl_filial As Label
+    Friend WithEvents btn_filial As Button
+    Friend WithEvents lab_filial As Label
+    Friend WithEvents field_filial As TextBox
+    Friend WithEvents field_data_inicial As TextBox
+    Friend WithEvents field_data_final As TextBox
+    Friend WithEvents btn_Informacao As ToolStripButton
+    Friend WithEvents cmb_modo_impressao As ComboBox
+    Friend WithEvents lab_modo_impressao As Label
+    Friend WithEvents pnl_Principal As Panel
+    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
+    Friend WithEvents btn_Abrir_Programa As ToolStripButton
+    Friend WithEvents pnl_Cabecalho As Panel
+    Friend WithEvents pnl_Filial As Panel
+    Friend WithEvents pnl_Empresa As Panel
+    Friend WithEvents lab_info As Label
+    Friend WithEvents pnl_DtFinal As Panel
+    Friend WithEvents pnl_DtInicial As Panel
+    Friend WithEvents pnlGrupoMapa As Panel
+    Friend WithEvents field_grupo_mapa As TextBox
+    Friend WithEvents btn_grupo_mapa As Button
+    Friend WithEvents lbl_grupo_mapa As Label
+    Friend WithEvents lab_grupo_mapa As Label
+    Friend WithEvents pnl_Produto As Panel
+    Friend WithEvents field_produto As TextBox
+    Friend WithEvents lbl_produto As Label
+    Friend WithEvents btn_produto As Button
+    Friend WithEvents lab_produto As Label
+    Friend WithEvents pnlControleArmamento As Panel
+    Friend WithEvents cmb_controle_armamento As ComboBox
+    Friend WithEvents lab_controle_armamento As Label
+    Friend WithEvents pnl_Entidade As Panel
+    Friend WithEvents field_entidade As TextBox
+    Friend WithEvents lbl_entidade As Label
+    Friend WithEvents btn_entidade As Button
+    Friend WithEvents lab_entidade As Label
+    Friend WithEvents Panel1 As Panel
+End Class

@@ -1,0 +1,50 @@
+Partial Class frm_Rel_Cadastros
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lab_DtFinal As System.Windows.Forms.Label
+    Friend WithEvents lab_DtInicial As System.Windows.Forms.Label
+    Friend WithEvents cmb_Modelo As System.Windows.Forms.ComboBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Layout As System.Windows.Forms.ComboBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Relatorio As System.Windows.Forms.ComboBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents bar_Menu As System.Windows.Forms.ToolStrip
+    Friend WithEvents btn_Ajuda As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Executar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Sair As System.Windows.Forms.ToolStripButton
+    Friend WithEvents txt_DtInicial As System.Windows.Forms.TextBox
+    Friend WithEvents txt_DtFinal As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Entidade As System.Windows.Forms.Label
+    Friend WithEvents btn_Entidade As System.Windows.Forms.Button
+    Friend WithEvents lab_Entidade As System.Windows.Forms.Label
+    Friend WithEvents txt_Entidade As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Vendedor As System.Windows.Forms.Label
+    Friend WithEvents btn_Vendedor As System.Windows.Forms.Button
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents txt_Vendedor As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Informacao As System.Windows.Forms.ToolStripButton
+    Friend WithEvents lbl_Tipo As System.Windows.Forms.Label
+    Friend WithEvents btn_Tipo As System.Windows.Forms.Button
+    Friend WithEvents lab_Tipo As System.Windows.Forms.Label
+    Friend WithEvents txt_Tipo As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Cidade As System.Windows.Forms.Label
+    Friend WithEvents btn_Cidade As System.Windows.Forms.Button
+    Friend WithEvents lab_Cidade As System.Windows.Forms.Label
+    Friend WithEvents txt_Cidade As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_UF As System.Windows.Forms.Label
+    Friend WithEvents btn_UF As System.Windows.Forms.Button
+    Friend WithEvents lab_UF As System.Windows.Forms.Label
+    Friend WithEvents txt_UF As System.Windows.Forms.TextBox
+    Friend WithEvents cmb_Modo_Impressao As System.Windows.Forms.ComboBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents pnl_Principal As System.Windows.Forms.Panel
+    Friend WithEvents txt_NrMelhor_Dia As System.Windows.Forms.TextBox
+    Friend WithEvents lab_NrMelhor_Dia As System.Windows.Forms.Label
+    Friend WithEvents lbl_Classificacao As System.Windows.Forms.Label
+    Friend WithEvents btn_Classificacao As System.Windows.Forms.Button
+    Friend WithEvents lab_Classificacao As System.Windows.Forms.Label
+    Friend WithEvents txt_Classificacao As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Grupo_Entidade As System.Windows.Forms.Label
+End Class

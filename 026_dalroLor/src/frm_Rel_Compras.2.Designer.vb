@@ -1,0 +1,49 @@
+Partial Class frm_Rel_Compras
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lab_DtFinal As System.Windows.Forms.Label
+    Friend WithEvents lab_DtInicial As System.Windows.Forms.Label
+    Friend WithEvents cmb_Modelo As System.Windows.Forms.ComboBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Layout As System.Windows.Forms.ComboBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Relatorio As System.Windows.Forms.ComboBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents bar_Menu As System.Windows.Forms.ToolStrip
+    Friend WithEvents btn_Ajuda As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Executar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Sair As System.Windows.Forms.ToolStripButton
+    Friend WithEvents txt_DtInicial As TextBox
+    Friend WithEvents txt_DtFinal As TextBox
+    Friend WithEvents lbl_Transportador As Label
+    Friend WithEvents btn_Transportador As Button
+    Friend WithEvents lab_Transportador As Label
+    Friend WithEvents txt_Transportador As TextBox
+    Friend WithEvents lbl_Departamento As Label
+    Friend WithEvents btn_Departamento As Button
+    Friend WithEvents lab_Departamento As LinkLabel
+    Friend WithEvents txt_Departamento As TextBox
+    Friend WithEvents lbl_FrPagto As Label
+    Friend WithEvents btn_FrPagto As Button
+    Friend WithEvents lab_FrPagto As Label
+    Friend WithEvents txt_FrPagto As TextBox
+    Friend WithEvents lbl_Carteira As Label
+    Friend WithEvents btn_Carteira As Button
+    Friend WithEvents lab_Carteira As Label
+    Friend WithEvents txt_Carteira As TextBox
+    Friend WithEvents lbl_Entidade As Label
+    Friend WithEvents btn_Entidade As Button
+    Friend WithEvents lab_Entidade As Label
+    Friend WithEvents txt_Entidade As TextBox
+    Friend WithEvents lbl_Filial As Label
+    Friend WithEvents btn_Filial As Button
+    Friend WithEvents lab_Filial As Label
+    Friend WithEvents ed_Filial As TextBox
+    Friend WithEvents lbl_Empresa As Label
+    Friend WithEvents btn_Empresa As Button
+    Friend WithEvents lab_Empresa As Label
+    Friend WithEvents ed_Empresa As TextBox
+    Friend WithEvents lbl_CME As Label
+    Friend WithEvents btn_CME As Button
+End Class

@@ -1,0 +1,56 @@
+Partial Class frm_Rel_Contabil
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txt_FrPagto As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Carteira As System.Windows.Forms.Label
+    Friend WithEvents btn_Carteira As System.Windows.Forms.Button
+    Friend WithEvents lab_Carteira As System.Windows.Forms.Label
+    Friend WithEvents txt_Carteira As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Conta_Corrente As System.Windows.Forms.Label
+    Friend WithEvents btn_Conta_Corrente As System.Windows.Forms.Button
+    Friend WithEvents lab_Conta_Corrente As System.Windows.Forms.Label
+    Friend WithEvents txt_Conta_Corrente As System.Windows.Forms.TextBox
+    Friend WithEvents cmb_Ocultar_Sem_Movimento As System.Windows.Forms.ComboBox
+    Friend WithEvents lab_Ocultar_Sem_Movimento As System.Windows.Forms.Label
+    Friend WithEvents cmb_Exibir_Filtro_Utilizado As System.Windows.Forms.ComboBox
+    Friend WithEvents lab_Exibir_Filtro_Utilizado As System.Windows.Forms.Label
+    Friend WithEvents txt_DtCompetencia As System.Windows.Forms.TextBox
+    Friend WithEvents lab_DtCompetencia As System.Windows.Forms.Label
+    Friend WithEvents X_Nao_Filtrar_Data As System.Windows.Forms.CheckBox
+    Friend WithEvents lab_DtCompentecia_Baixas As System.Windows.Forms.Label
+    Friend WithEvents txt_DtCompetencia_Baixa As System.Windows.Forms.TextBox
+    Friend WithEvents lab_DtCompetencia_Baixa As System.Windows.Forms.Label
+    Friend WithEvents cmb_Ocultar_CG_Sem_Movimento As System.Windows.Forms.ComboBox
+    Friend WithEvents lab_Ocultar_CG_Sem_Movimento As System.Windows.Forms.Label
+    Friend WithEvents cmb_Metodo_Totalizacao As System.Windows.Forms.ComboBox
+    Friend WithEvents lab_Metodo_Totalizacao As System.Windows.Forms.Label
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Abrir_Programa As System.Windows.Forms.ToolStripButton
+    Friend WithEvents pnl_Cabecalho As System.Windows.Forms.Panel
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents pnl_Metodo_Totalizacao As System.Windows.Forms.Panel
+    Friend WithEvents pnl_Exibir_Filtro_Utilizado As System.Windows.Forms.Panel
+    Friend WithEvents pnl_Ocultar_CG_Sem_Movimento As System.Windows.Forms.Panel
+    Friend WithEvents pnl_Ocultar_Sem_Movimento As System.Windows.Forms.Panel
+    Friend WithEvents pnl_DtCompetencia_Baixa As System.Windows.Forms.Panel
+    Friend WithEvents pnl_DtCompetencia As System.Windows.Forms.Panel
+    Friend WithEvents pnl_Conta_Corrente As System.Windows.Forms.Panel
+    Friend WithEvents pnl_FrPagto As System.Windows.Forms.Panel
+    Friend WithEvents pnl_Carteira As System.Windows.Forms.Panel
+    Friend WithEvents pnl_Conta_Gerencial As System.Windows.Forms.Panel
+    Friend WithEvents pnl_Conta_Contabil As System.Windows.Forms.Panel
+    Friend WithEvents pnl_Centro_Custo As System.Windows.Forms.Panel
+    Friend WithEvents pnl_Entidade As System.Windows.Forms.Panel
+    Friend WithEvents pnl_Filial As System.Windows.Forms.Panel
+    Friend WithEvents pnl_Empresa As System.Windows.Forms.Panel
+    Friend WithEvents pnl_Historico As System.Windows.Forms.Panel
+    Friend WithEvents pnl_Conta_Debito As System.Windows.Forms.Panel
+    Friend WithEvents pnl_Conta_Credito As System.Windows.Forms.Panel
+    Friend WithEvents lbl_Conta_Credito As System.Windows.Forms.Label
+    Friend WithEvents btn_Conta_Credito As System.Windows.Forms.Button
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents txt_Conta_Credito As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Conta_Debito As System.Windows.Forms.Label
+    Friend WithEvents btn_Conta_Debito As System.Windows.Forms.Button
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,55 @@
+Partial Class frm_Rel_Faturamento
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txt_CFOP As System.Windows.Forms.TextBox
+    Friend WithEvents lab_CFOP As System.Windows.Forms.Label
+    Friend WithEvents pnl_NrDocumento As System.Windows.Forms.Panel
+    Friend WithEvents txt_NrDocumento As System.Windows.Forms.TextBox
+    Friend WithEvents lab_NrDocumento As System.Windows.Forms.Label
+    Friend WithEvents pnl_NrMelhor_Dia As System.Windows.Forms.Panel
+    Friend WithEvents txt_NrMelhor_Dia As System.Windows.Forms.TextBox
+    Friend WithEvents lab_NrMelhor_Dia As System.Windows.Forms.Label
+    Friend WithEvents pnl_Exibir_Cupom_Fiscal As System.Windows.Forms.Panel
+    Friend WithEvents cmb_Exibir_Cupom_Fiscal As System.Windows.Forms.ComboBox
+    Friend WithEvents lab_Exibir_Cupom_Fiscal As System.Windows.Forms.Label
+    Friend WithEvents pnl_Somente_Conferidos As System.Windows.Forms.Panel
+    Friend WithEvents cmb_Somente_Conferidos As System.Windows.Forms.ComboBox
+    Friend WithEvents lab_Somente_Conferidos As System.Windows.Forms.Label
+    Friend WithEvents pnl_Detalhar_Itens_Servicos As System.Windows.Forms.Panel
+    Friend WithEvents cmb_Detalhar_Itens_Servicos As System.Windows.Forms.ComboBox
+    Friend WithEvents lab_Detalhar_Itens_Servicos As System.Windows.Forms.Label
+    Friend WithEvents pnl_OS_Agrupada As System.Windows.Forms.Panel
+    Friend WithEvents cmb_OS_Agrupada As System.Windows.Forms.ComboBox
+    Friend WithEvents lab_OS_Agrupada As System.Windows.Forms.Label
+    Friend WithEvents pnl_UF As System.Windows.Forms.Panel
+    Friend WithEvents txt_UF As System.Windows.Forms.TextBox
+    Friend WithEvents lab_UF As System.Windows.Forms.Label
+    Friend WithEvents btn_UF As System.Windows.Forms.Button
+    Friend WithEvents lbl_UF As System.Windows.Forms.Label
+    Friend WithEvents pnl_UF_Prestacao_Servico As System.Windows.Forms.Panel
+    Friend WithEvents txt_UF_Prestacao_Servico As System.Windows.Forms.TextBox
+    Friend WithEvents lab_UF_Prestacao_Servico As System.Windows.Forms.Label
+    Friend WithEvents btn_UF_Prestacao_Servico As System.Windows.Forms.Button
+    Friend WithEvents lbl_UF_Prestacao_Servico As System.Windows.Forms.Label
+    Friend WithEvents pnl_Exibir_Todos_Produtos As System.Windows.Forms.Panel
+    Friend WithEvents cmb_Exibir_Todos_Produtos As System.Windows.Forms.ComboBox
+    Friend WithEvents lab_Exibir_Todos_Produtos As System.Windows.Forms.Label
+    Friend WithEvents pnl_Entidades_Ativas As System.Windows.Forms.Panel
+    Friend WithEvents cmb_Entidades_Ativas As System.Windows.Forms.ComboBox
+    Friend WithEvents lab_Entidades_Ativas As System.Windows.Forms.Label
+    Friend WithEvents pnl_tomador_Frete As System.Windows.Forms.Panel
+    Friend WithEvents txt_tomador_Frete As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_tomador_Frete As System.Windows.Forms.Label
+    Friend WithEvents btn_tomador_Frete As System.Windows.Forms.Button
+    Friend WithEvents lab_tomador_Frete As System.Windows.Forms.Label
+    Friend WithEvents pnl_Rota As System.Windows.Forms.Panel
+    Friend WithEvents txt_Rota As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Rota As System.Windows.Forms.Label
+    Friend WithEvents btn_Rota As System.Windows.Forms.Button
+    Friend WithEvents lab_Rota As System.Windows.Forms.Label
+    Friend WithEvents pnl_Funcionario As System.Windows.Forms.Panel
+    Friend WithEvents txt_Funcionario As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Funcionario As System.Windows.Forms.Label
+    Friend WithEvents lab_Funcionario As System.Windows.Forms.Label
+    Friend WithEvents btn_Funcionario As System.Windows.Forms.Button
+End Class

@@ -1,0 +1,51 @@
+Partial Class frm_Rel_Faturamento
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents pnl_NCM As System.Windows.Forms.Panel
+    Friend WithEvents txt_NCM As System.Windows.Forms.TextBox
+    Friend WithEvents btn_NCM As System.Windows.Forms.Button
+    Friend WithEvents lab_NCM As System.Windows.Forms.Label
+    Friend WithEvents pnl_Obra As System.Windows.Forms.Panel
+    Friend WithEvents txt_Obra As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Obra As System.Windows.Forms.Button
+    Friend WithEvents lbl_Obra As System.Windows.Forms.Label
+    Friend WithEvents lab_Obra As System.Windows.Forms.Label
+    Friend WithEvents pnl_Tipo_Atendimento As System.Windows.Forms.Panel
+    Friend WithEvents txt_Tipo_Atendimento As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Tipo_Atendimento As System.Windows.Forms.Label
+    Friend WithEvents btn_Tipo_Atendimento As System.Windows.Forms.Button
+    Friend WithEvents lab_Tipo_Atendimento As System.Windows.Forms.Label
+    Friend WithEvents pnl_SubDepartamento As System.Windows.Forms.Panel
+    Friend WithEvents lbl_SubDepartamento As System.Windows.Forms.Label
+    Friend WithEvents btn_SubDepartamento As System.Windows.Forms.Button
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents txt_SubDepartamento As System.Windows.Forms.TextBox
+    Friend WithEvents pnl_Departamento As System.Windows.Forms.Panel
+    Friend WithEvents lbl_Departamento As System.Windows.Forms.Label
+    Friend WithEvents btn_Departamento As System.Windows.Forms.Button
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents txt_Departamento As System.Windows.Forms.TextBox
+    Friend WithEvents pnl_Convenio_Empresa As System.Windows.Forms.Panel
+    Friend WithEvents lbl_Convenio_Empresa As System.Windows.Forms.Label
+    Friend WithEvents btn_Convenio_Empresa As System.Windows.Forms.Button
+    Friend WithEvents lab_Convenio_Empresa As System.Windows.Forms.Label
+    Friend WithEvents txt_Convenio_Empresa As System.Windows.Forms.TextBox
+    Friend WithEvents pnl_Contrato_Fixo_Periodo As System.Windows.Forms.Panel
+    Friend WithEvents clb_Periodo As System.Windows.Forms.CheckedListBox
+    Friend WithEvents lab_Periodo As System.Windows.Forms.Label
+    Friend WithEvents pnl_Exibir_Todas_Filiais As System.Windows.Forms.Panel
+    Friend WithEvents cmb_Exibir_Todas_Filiais As System.Windows.Forms.ComboBox
+    Friend WithEvents lab_Exibir_Todas_Filiais As System.Windows.Forms.Label
+    Friend WithEvents pnl_Principal As System.Windows.Forms.Panel
+    Friend WithEvents pnl_Status_Produto As System.Windows.Forms.Panel
+    Friend WithEvents cmb_Status_Produto As System.Windows.Forms.ComboBox
+    Friend WithEvents lab_Status_Produto As System.Windows.Forms.Label
+    Friend WithEvents pnl_Equipamento As System.Windows.Forms.Panel
+    Friend WithEvents lbl_Equipamento As System.Windows.Forms.Label
+    Friend WithEvents btn_Equipamento As System.Windows.Forms.Button
+    Friend WithEvents lab_Equipamento As System.Windows.Forms.Label
+    Friend WithEvents txt_Equipamento As System.Windows.Forms.TextBox
+    Friend WithEvents pnl_Tipo_Pedido As System.Windows.Forms.Panel
+    Friend WithEvents txt_Tipo_Pedido As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Tipo_Pedido As System.Windows.Forms.Button
+End Class

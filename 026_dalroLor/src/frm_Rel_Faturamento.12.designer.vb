@@ -1,0 +1,51 @@
+Partial Class frm_Rel_Faturamento
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lbl_Tipo_Pedido As System.Windows.Forms.Label
+    Friend WithEvents lab_Tipo_Pedido As System.Windows.Forms.Label
+    Friend WithEvents pnl_Contrato As System.Windows.Forms.Panel
+    Friend WithEvents txt_Contratos As System.Windows.Forms.TextBox
+    Friend WithEvents lab_Contratos As System.Windows.Forms.Label
+    Friend WithEvents lab_Contratos_Informacao As System.Windows.Forms.Label
+    Friend WithEvents btn_Contratos As System.Windows.Forms.Button
+    Friend WithEvents pnl_Contato As System.Windows.Forms.Panel
+    Friend WithEvents lbl_Contato As System.Windows.Forms.Label
+    Friend WithEvents btn_Contato As System.Windows.Forms.Button
+    Friend WithEvents txt_Contato As System.Windows.Forms.TextBox
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents pnl_Data_Garantia As System.Windows.Forms.Panel
+    Friend WithEvents txt_DataGarantia_Final As System.Windows.Forms.TextBox
+    Friend WithEvents txt_DataGarantia_Inicial As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents lab_DataGarantia_Inicial_Final As System.Windows.Forms.Label
+    Friend WithEvents pnl_Promocao As System.Windows.Forms.Panel
+    Friend WithEvents btn_Promocao As System.Windows.Forms.Button
+    Friend WithEvents txt_Promocao As System.Windows.Forms.TextBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Promocao As System.Windows.Forms.Label
+    Friend WithEvents pnl_Validar_Data_Rec_Cheque As System.Windows.Forms.Panel
+    Friend WithEvents cmb_Validar_Data_Rec_Cheque As System.Windows.Forms.ComboBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents pnl_Classificacao_Produtos As System.Windows.Forms.Panel
+    Friend WithEvents txt_Classificacao_Material As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Classificacao_Material As System.Windows.Forms.Label
+    Friend WithEvents btn_Classificacao_Material As System.Windows.Forms.Button
+    Friend WithEvents lab_Classificacao_Material As System.Windows.Forms.Label
+    Friend WithEvents pnl_Exibir_Todos_Contratos As System.Windows.Forms.Panel
+    Friend WithEvents cmb_Exibir_Todos_Contratos As System.Windows.Forms.ComboBox
+    Friend WithEvents lab_Exibir_Todos_Contratos As System.Windows.Forms.Label
+    Friend WithEvents pnl_Contrato_Mes_Reajuste As System.Windows.Forms.Panel
+    Friend WithEvents clb_Periodo_Reajuste As System.Windows.Forms.CheckedListBox
+    Friend WithEvents lab_Periodo_Reajuste As System.Windows.Forms.Label
+    Friend WithEvents pnl_Contrato_Numero As System.Windows.Forms.Panel
+    Friend WithEvents txt_Nro_Contrato As System.Windows.Forms.TextBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents pnl_Contrato_Alteracao As System.Windows.Forms.Panel
+    Friend WithEvents btn_Contrato_Alteracao As System.Windows.Forms.Button
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents pnl_Contrato_Ano_Reajuste As System.Windows.Forms.Panel
+    Friend WithEvents txt_Ano_Reajuste_Contrato As System.Windows.Forms.TextBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents txt_Contrato_Alteracao As System.Windows.Forms.TextBox
+    Friend WithEvents pnl_Estado As System.Windows.Forms.Panel
+End Class

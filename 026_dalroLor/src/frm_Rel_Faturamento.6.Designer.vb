@@ -1,0 +1,53 @@
+Partial Class frm_Rel_Faturamento
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents bar_Menu As System.Windows.Forms.ToolStrip
+    Friend WithEvents btn_Ajuda As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Executar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Sair As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Informacao As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Abrir_Programa As System.Windows.Forms.ToolStripButton
+    Friend WithEvents pnl_Cabecalho As System.Windows.Forms.Panel
+    Friend WithEvents cmb_Data_Filtrar As System.Windows.Forms.ComboBox
+    Friend WithEvents lab_Data_Filtrar As System.Windows.Forms.Label
+    Friend WithEvents cmb_Relatorio As System.Windows.Forms.ComboBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents txt_DtFinal As System.Windows.Forms.TextBox
+    Friend WithEvents cmb_Modo_Impressao As System.Windows.Forms.ComboBox
+    Friend WithEvents cmb_Layout As System.Windows.Forms.ComboBox
+    Friend WithEvents lab_DtInicial As System.Windows.Forms.Label
+    Friend WithEvents txt_DtInicial As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents lab_DtFinal As System.Windows.Forms.Label
+    Friend WithEvents cmb_Modelo As System.Windows.Forms.ComboBox
+    Friend WithEvents cmb_Percentual As System.Windows.Forms.ComboBox
+    Friend WithEvents lab_Percentual As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents pnl_Empresa As Panel
+    Friend WithEvents ed_Empresa As TextBox
+    Friend WithEvents lab_Empresa As Label
+    Friend WithEvents btn_Empresa As Button
+    Friend WithEvents lbl_Empresa As Label
+    Friend WithEvents pnl_Filial As Panel
+    Friend WithEvents ed_Filial As TextBox
+    Friend WithEvents lbl_Filial As Label
+    Friend WithEvents btn_Filial As Button
+    Friend WithEvents lab_Filial As Label
+    Friend WithEvents pnl_Carteira As Panel
+    Friend WithEvents txt_Carteira As TextBox
+    Friend WithEvents lab_Carteira As Label
+    Friend WithEvents btn_Carteira As Button
+    Friend WithEvents lbl_Carteira As Label
+    Friend WithEvents pnl_FrPagto As Panel
+    Friend WithEvents txt_FrPagto As TextBox
+    Friend WithEvents lab_FrPagto As Label
+    Friend WithEvents btn_FrPagto As Button
+    Friend WithEvents lbl_FrPagto As Label
+    Friend WithEvents pnl_Transportador As Panel
+    Friend WithEvents txt_Transportador As TextBox
+    Friend WithEvents lab_Transportador As Label
+End Class

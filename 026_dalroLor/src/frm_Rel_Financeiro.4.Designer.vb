@@ -1,0 +1,55 @@
+Partial Class frm_Rel_Financeiro
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents bar_Menu As System.Windows.Forms.ToolStrip
+    Friend WithEvents btn_Ajuda As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Executar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Sair As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Informacao As System.Windows.Forms.ToolStripButton
+    Friend WithEvents pnl_Principal As System.Windows.Forms.Panel
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Abrir_Programa As System.Windows.Forms.ToolStripButton
+    Friend WithEvents pnl_Cabecalho_Datas As System.Windows.Forms.Panel
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents pnlData4 As System.Windows.Forms.Panel
+    Friend WithEvents btnRmvPanel4 As System.Windows.Forms.Button
+    Friend WithEvents cmbData4 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents txtDFinal4 As System.Windows.Forms.TextBox
+    Friend WithEvents txtDInicial4 As System.Windows.Forms.TextBox
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents pnlData3 As System.Windows.Forms.Panel
+    Friend WithEvents btnRmvPanel3 As System.Windows.Forms.Button
+    Friend WithEvents btnPnlData3 As System.Windows.Forms.Button
+    Friend WithEvents cmbData3 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents txtDFinal3 As System.Windows.Forms.TextBox
+    Friend WithEvents txtDInicial3 As System.Windows.Forms.TextBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents pnlData2 As System.Windows.Forms.Panel
+    Friend WithEvents btnRmvPanel2 As System.Windows.Forms.Button
+    Friend WithEvents btnPnlData2 As System.Windows.Forms.Button
+    Friend WithEvents cmbData2 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents txtDFinal2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtDInicial2 As System.Windows.Forms.TextBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents pnlData1 As System.Windows.Forms.Panel
+    Friend WithEvents btnPnlData1 As System.Windows.Forms.Button
+    Friend WithEvents cmb_Data_Filtrar As System.Windows.Forms.ComboBox
+    Friend WithEvents lab_DtFinal As System.Windows.Forms.Label
+    Friend WithEvents txt_DtFinal As System.Windows.Forms.TextBox
+    Friend WithEvents txt_DtInicial As System.Windows.Forms.TextBox
+    Friend WithEvents lab_DtInicial As System.Windows.Forms.Label
+    Friend WithEvents lab_Data_Filtrar As System.Windows.Forms.Label
+    Friend WithEvents pnl_Tipo_Entidade As System.Windows.Forms.Panel
+    Friend WithEvents cmb_Tipo_Entidade As System.Windows.Forms.ComboBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents pnl_Exibir_Somente_Adto_Fornecedor As System.Windows.Forms.Panel
+    Friend WithEvents cmb_Exibir_Somente_Adto_Fornecedor As System.Windows.Forms.ComboBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+End Class

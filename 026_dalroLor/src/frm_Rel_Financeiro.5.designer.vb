@@ -1,0 +1,50 @@
+Partial Class frm_Rel_Financeiro
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents pnl_Pedidos_Previsao_Fluxo As System.Windows.Forms.Panel
+    Friend WithEvents cmb_Pedidos_Previsao_Fluxo As System.Windows.Forms.ComboBox
+    Friend WithEvents lab_Pedidos_Previsao_Fluxo As System.Windows.Forms.Label
+    Friend WithEvents pnl_Filtro_Fluxo_Caixa_Previsto As System.Windows.Forms.Panel
+    Friend WithEvents cmb_Filtro_Fluxo_Caixa_Previsto As System.Windows.Forms.ComboBox
+    Friend WithEvents lab_Filtro_Fluxo_Caixa_Previsto As System.Windows.Forms.Label
+    Friend WithEvents pnl_Somente_Titulos_Faturas_Agrupadas As System.Windows.Forms.Panel
+    Friend WithEvents cmb_Somente_Titulos_Faturas_Agrupadas As System.Windows.Forms.ComboBox
+    Friend WithEvents lab_Somente_Titulos_Faturas_Agrupadas As System.Windows.Forms.Label
+    Friend WithEvents pnl_Situacao As System.Windows.Forms.Panel
+    Friend WithEvents cmb_Situacao As System.Windows.Forms.ComboBox
+    Friend WithEvents lab_Situacao As System.Windows.Forms.Label
+    Friend WithEvents pnl_NrDocumento As System.Windows.Forms.Panel
+    Friend WithEvents txt_NrDocumento_Final As System.Windows.Forms.TextBox
+    Friend WithEvents txt_NrDocumento_Inicial As System.Windows.Forms.TextBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents lab_NrDocumento_Inicial_Final As System.Windows.Forms.Label
+    Friend WithEvents pnl_NrCheque As System.Windows.Forms.Panel
+    Friend WithEvents txt_NrCheque As System.Windows.Forms.TextBox
+    Friend WithEvents lab_NrCheque As System.Windows.Forms.Label
+    Friend WithEvents pnl_NrGrau_Inadimplencia As System.Windows.Forms.Panel
+    Friend WithEvents txt_NrGrau_Inadimplencia As System.Windows.Forms.TextBox
+    Friend WithEvents lab_NrGrau_Inadimplencia As System.Windows.Forms.Label
+    Friend WithEvents pnl_Cotacao_Moeda As System.Windows.Forms.Panel
+    Friend WithEvents txt_Cotacao_Moeda As System.Windows.Forms.TextBox
+    Friend WithEvents lab_Cotacao_Moeda As System.Windows.Forms.Label
+    Friend WithEvents pnl_Pr_Multa As System.Windows.Forms.Panel
+    Friend WithEvents txt_Pr_Multa As System.Windows.Forms.TextBox
+    Friend WithEvents lab_Pr_Multa As System.Windows.Forms.Label
+    Friend WithEvents pnl_Pr_Juros As System.Windows.Forms.Panel
+    Friend WithEvents txt_Pr_Juros As System.Windows.Forms.TextBox
+    Friend WithEvents lab_Pr_Juros As System.Windows.Forms.Label
+    Friend WithEvents pnl_Convenio_Empresa As System.Windows.Forms.Panel
+    Friend WithEvents lbl_Convenio_Empresa As System.Windows.Forms.Label
+    Friend WithEvents btn_Convenio_Empresa As System.Windows.Forms.Button
+    Friend WithEvents lab_Convenio_Empresa As System.Windows.Forms.Label
+    Friend WithEvents txt_Convenio_Empresa As System.Windows.Forms.TextBox
+    Friend WithEvents pnl_Conta_Gerencial As System.Windows.Forms.Panel
+    Friend WithEvents txt_Conta_Gerencial As System.Windows.Forms.TextBox
+    Friend WithEvents lab_Conta_Gerencial As System.Windows.Forms.Label
+    Friend WithEvents btn_Conta_Gerencial As System.Windows.Forms.Button
+    Friend WithEvents lbl_Conta_Gerencial As System.Windows.Forms.Label
+    Friend WithEvents pnl_Centro_Custo As System.Windows.Forms.Panel
+    Friend WithEvents txt_Centro_Custo As System.Windows.Forms.TextBox
+    Friend WithEvents lab_Centro_Custo As System.Windows.Forms.Label
+    Friend WithEvents btn_Centro_Custo As System.Windows.Forms.Button
+End Class

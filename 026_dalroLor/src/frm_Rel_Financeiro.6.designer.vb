@@ -1,0 +1,51 @@
+Partial Class frm_Rel_Financeiro
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lbl_Centro_Custo As System.Windows.Forms.Label
+    Friend WithEvents pnl_Portador As System.Windows.Forms.Panel
+    Friend WithEvents txt_Portador As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Portador As System.Windows.Forms.Label
+    Friend WithEvents btn_Portador As System.Windows.Forms.Button
+    Friend WithEvents lab_Portador As System.Windows.Forms.Label
+    Friend WithEvents pnl_Convenio_Banco As System.Windows.Forms.Panel
+    Friend WithEvents txt_Convenio As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Convenio As System.Windows.Forms.Label
+    Friend WithEvents btn_Convenio As System.Windows.Forms.Button
+    Friend WithEvents lab_Convenio As System.Windows.Forms.Label
+    Friend WithEvents pnl_Cidade As System.Windows.Forms.Panel
+    Friend WithEvents lbl_Cidade As System.Windows.Forms.Label
+    Friend WithEvents btn_Cidade As System.Windows.Forms.Button
+    Friend WithEvents txt_Cidade As System.Windows.Forms.TextBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents pnl_Regiao As System.Windows.Forms.Panel
+    Friend WithEvents txt_Regiao As System.Windows.Forms.TextBox
+    Friend WithEvents lab_Regiao As System.Windows.Forms.Label
+    Friend WithEvents btn_Regiao As System.Windows.Forms.Button
+    Friend WithEvents lbl_Regiao As System.Windows.Forms.Label
+    Friend WithEvents pnl_Tipo As System.Windows.Forms.Panel
+    Friend WithEvents txt_Tipo As System.Windows.Forms.TextBox
+    Friend WithEvents lab_Tipo As System.Windows.Forms.Label
+    Friend WithEvents btn_Tipo As System.Windows.Forms.Button
+    Friend WithEvents lbl_Tipo As System.Windows.Forms.Label
+    Friend WithEvents pnl_Moeda As System.Windows.Forms.Panel
+    Friend WithEvents txt_Moeda As System.Windows.Forms.TextBox
+    Friend WithEvents lab_Moeda As System.Windows.Forms.Label
+    Friend WithEvents btn_Moeda As System.Windows.Forms.Button
+    Friend WithEvents lbl_Moeda As System.Windows.Forms.Label
+    Friend WithEvents pnl_Impressora As System.Windows.Forms.Panel
+    Friend WithEvents txt_Impressora As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Impressora As System.Windows.Forms.Label
+    Friend WithEvents btn_Impressora As System.Windows.Forms.Button
+    Friend WithEvents lab_Impressora As System.Windows.Forms.Label
+    Friend WithEvents pnl_Grupo As System.Windows.Forms.Panel
+    Friend WithEvents txt_Grupo As System.Windows.Forms.TextBox
+    Friend WithEvents lab_Grupo As System.Windows.Forms.Label
+    Friend WithEvents btn_Grupo As System.Windows.Forms.Button
+    Friend WithEvents lbl_Grupo As System.Windows.Forms.Label
+    Friend WithEvents pnl_Servico As System.Windows.Forms.Panel
+    Friend WithEvents txt_Servico As System.Windows.Forms.TextBox
+    Friend WithEvents lab_Servico As System.Windows.Forms.Label
+    Friend WithEvents btn_Servico As System.Windows.Forms.Button
+    Friend WithEvents lbl_Servico As System.Windows.Forms.Label
+    Friend WithEvents pnl_Conta_Contabil As System.Windows.Forms.Panel
+End Class

@@ -1,0 +1,56 @@
+Partial Class frm_Rel_Financeiro
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btn_Vendedor As System.Windows.Forms.Button
+    Friend WithEvents lbl_Vendedor As System.Windows.Forms.Label
+    Friend WithEvents pnl_Entidade As System.Windows.Forms.Panel
+    Friend WithEvents txt_Entidade As System.Windows.Forms.TextBox
+    Friend WithEvents lab_Entidade As System.Windows.Forms.Label
+    Friend WithEvents btn_Entidade As System.Windows.Forms.Button
+    Friend WithEvents lbl_Entidade As System.Windows.Forms.Label
+    Friend WithEvents pnl_Filial As System.Windows.Forms.Panel
+    Friend WithEvents ed_Filial As System.Windows.Forms.TextBox
+    Friend WithEvents lab_Filial As System.Windows.Forms.Label
+    Friend WithEvents btn_Filial As System.Windows.Forms.Button
+    Friend WithEvents lbl_Filial As System.Windows.Forms.Label
+    Friend WithEvents pnl_Empresa As System.Windows.Forms.Panel
+    Friend WithEvents ed_Empresa As System.Windows.Forms.TextBox
+    Friend WithEvents lab_Empresa As System.Windows.Forms.Label
+    Friend WithEvents btn_Empresa As System.Windows.Forms.Button
+    Friend WithEvents lbl_Empresa As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents pnl_Cabecalho As System.Windows.Forms.Panel
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents txtDataPosicao As System.Windows.Forms.TextBox
+    Friend WithEvents cmb_Layout As System.Windows.Forms.ComboBox
+    Friend WithEvents cmb_Modelo As System.Windows.Forms.ComboBox
+    Friend WithEvents cmb_Relatorio As System.Windows.Forms.ComboBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Modo_Impressao As System.Windows.Forms.ComboBox
+    Friend WithEvents pnlData5 As System.Windows.Forms.Panel
+    Friend WithEvents btnRmvPanel5 As System.Windows.Forms.Button
+    Friend WithEvents cmbData5 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents txtDFinal5 As System.Windows.Forms.TextBox
+    Friend WithEvents txtDInicial5 As System.Windows.Forms.TextBox
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents btnPnlData4 As System.Windows.Forms.Button
+    Friend WithEvents pnlExibirTranferenciasEntreContas As System.Windows.Forms.Panel
+    Friend WithEvents cmbExibirTransferenciasEntreContas As System.Windows.Forms.ComboBox
+    Friend WithEvents lbExibirTranferenciasEntreContas As System.Windows.Forms.Label
+    Friend WithEvents pnlExibirLancamentosDiarios As System.Windows.Forms.Panel
+    Friend WithEvents cmbExibirLancamentosDiarios As System.Windows.Forms.ComboBox
+    Friend WithEvents lbExibirLancamentosDiarios As System.Windows.Forms.Label
+    Friend WithEvents cmb_Transferencia_Cheques As System.Windows.Forms.ComboBox
+    Friend WithEvents lab_Transferencia_Cheques As System.Windows.Forms.Label
+    Friend WithEvents pnlCME As System.Windows.Forms.Panel
+    Friend WithEvents txt_CME_DUF As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_CME_DUF As System.Windows.Forms.Label
+    Friend WithEvents NaturezaCME As System.Windows.Forms.Label
+    Friend WithEvents btn_CME_DUF As System.Windows.Forms.Button
+    Friend WithEvents pnlExibirAdiantamentos As System.Windows.Forms.Panel
+End Class

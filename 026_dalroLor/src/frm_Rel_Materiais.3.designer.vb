@@ -1,0 +1,4 @@
+Partial Class frm_Rel_Materiais
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,50 @@
+Partial Class frm_Requisicao
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btn_Detalhamento_Contabilizacao As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents ed_VlServicos As System.Windows.Forms.TextBox
+    Friend WithEvents stb_Usuarios As System.Windows.Forms.StatusStrip
+    Friend WithEvents ed_DtCadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_DtCadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Cadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_Usuario As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_DtAtualizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_DtAtualizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Atualizou As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_UsuarioAt As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_Vendedor As System.Windows.Forms.Label
+    Friend WithEvents btn_Vendedor As System.Windows.Forms.Button
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents txt_Vendedor As System.Windows.Forms.TextBox
+    Friend WithEvents txt_Ordem_Producao As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents btn_Ordem_Producao As System.Windows.Forms.Button
+    Friend WithEvents lbl_Ordem_Producao As System.Windows.Forms.Label
+    Friend WithEvents btn_Historico_Alteracoes As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Finalizar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Cancela_Requisicao As System.Windows.Forms.ToolStripButton
+    Friend WithEvents lbl_Status As System.Windows.Forms.Label
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents ed_Status As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Conta_Gerencial As System.Windows.Forms.Label
+    Friend WithEvents btn_Conta_Gerencial As System.Windows.Forms.Button
+    Friend WithEvents Label44 As System.Windows.Forms.Label
+    Friend WithEvents txt_Conta_Gerencial As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents ed_VlDesconto_Itens As System.Windows.Forms.TextBox
+    Friend WithEvents txt_Ordem_Servico As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Ordem_Servico As System.Windows.Forms.Button
+    Friend WithEvents lbl_Ordem_Servico As System.Windows.Forms.Label
+    Friend WithEvents lkb_Ordem_Servico As System.Windows.Forms.LinkLabel
+    Friend WithEvents txt_Funcionario As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Funcionario As System.Windows.Forms.Button
+    Friend WithEvents lbl_Funcionario As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents btn_Orcamento As System.Windows.Forms.ToolStripButton
+    Friend WithEvents lab_UsuarioAutorizou_Credito As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_UsuarioAutorizou_Credito As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_UsuarioAutorizou_Credito As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents btn_Custos As System.Windows.Forms.ToolStripButton
+    Friend WithEvents txt_Codigo As System.Windows.Forms.TextBox
+End Class

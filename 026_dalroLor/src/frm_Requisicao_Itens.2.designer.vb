@@ -1,0 +1,56 @@
+Partial Class frm_Requisicao_Itens
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txt_VlDesconto As System.Windows.Forms.TextBox
+    Friend WithEvents txt_OBS As System.Windows.Forms.TextBox
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents btn_Historico_Alteracoes As System.Windows.Forms.ToolStripButton
+    Friend WithEvents txt_Unidade_Conversao As System.Windows.Forms.TextBox
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents btn_Unidade_Conversao As System.Windows.Forms.Button
+    Friend WithEvents lbl_Unidade_Conversao As System.Windows.Forms.Label
+    Friend WithEvents lbl_VlUnitario_Convertido As System.Windows.Forms.Label
+    Friend WithEvents lbl_NrQuantidade_Convertida As System.Windows.Forms.Label
+    Friend WithEvents pnl_Principal As System.Windows.Forms.Panel
+    Friend WithEvents stb_Usuarios As System.Windows.Forms.StatusStrip
+    Friend WithEvents ed_DtCadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_DtCadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Cadastro As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_Usuario As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_DtAtualizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_DtAtualizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Atualizou As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_UsuarioAt As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents txt_Obs_Interna As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents dgv_Detalhamento As System.Windows.Forms.DataGridView
+    Friend WithEvents btn_Serie As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents ed_TotalVl_Desconto As System.Windows.Forms.TextBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents ed_TotalVl_Liquido As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Almoxarifado As System.Windows.Forms.Label
+    Friend WithEvents btn_Almoxarifado As System.Windows.Forms.Button
+    Friend WithEvents lab_Almoxarifado As System.Windows.Forms.Label
+    Friend WithEvents txt_Almoxarifado As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Excluir As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents btn_Excluir_Item As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_Excluir_Multiplos As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lbl_Estoque As System.Windows.Forms.Label
+    Friend WithEvents CD_ITEM As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_MATERIAL As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_IDENTIFICACAO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_MATERIAL As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_QUANTIDADE As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_UNITARIO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents PR_DESCONTO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_DESCONTO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_TOTAL As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_TOTAL_LIQUIDO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_LOTE As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents txt_TabelaContabil As System.Windows.Forms.TextBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents btn_TabelaContabil As System.Windows.Forms.Button
+    Friend WithEvents lbl_TabelaContabil As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,54 @@
+Partial Class frm_Requisicao_Simplificada
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ed_DtAtualizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_DtAtualizacao As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Atualizou As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_UsuarioAt As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_Vendedor As System.Windows.Forms.Label
+    Friend WithEvents btn_Vendedor As System.Windows.Forms.Button
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents txt_Vendedor As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Historico_Alteracoes As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Finalizar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Cancela_Requisicao As System.Windows.Forms.ToolStripButton
+    Friend WithEvents lbl_Status As System.Windows.Forms.Label
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents ed_Status As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents ed_VlDesconto_Itens As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Orcamento As System.Windows.Forms.ToolStripButton
+    Friend WithEvents lab_UsuarioAutorizou_Credito As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ed_UsuarioAutorizou_Credito As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_UsuarioAutorizou_Credito As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents btn_Custos As System.Windows.Forms.ToolStripButton
+    Friend WithEvents pnl_Cabecalho As System.Windows.Forms.Panel
+    Friend WithEvents pnl_Produtos As System.Windows.Forms.Panel
+    Friend WithEvents dgv_Detalhamento As System.Windows.Forms.DataGridView
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents ed_Item As System.Windows.Forms.TextBox
+    Friend WithEvents txt_Produto As System.Windows.Forms.TextBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents btn_Produto As System.Windows.Forms.Button
+    Friend WithEvents lbl_Produto As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents txt_NrQuantidade As System.Windows.Forms.TextBox
+    Friend WithEvents txt_PrDesconto_Item As System.Windows.Forms.TextBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents txt_VlUnitario As System.Windows.Forms.TextBox
+    Friend WithEvents txt_VlDesconto_Item As System.Windows.Forms.TextBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents ed_VlTotal_Item As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Unidade As System.Windows.Forms.Label
+    Friend WithEvents lbl_ID As System.Windows.Forms.Label
+    Friend WithEvents CD_ITEM As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CD_MATERIAL As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_MATERIAL As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NR_QUANTIDADE As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_UNITARIO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents PR_DESCONTO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_DESCONTO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VL_TOTAL As System.Windows.Forms.DataGridViewTextBoxColumn
+End Class

@@ -1,0 +1,54 @@
+Partial Class frm_Servicos
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Panel53 As Panel
+    Friend WithEvents Panel54 As Panel
+    Friend WithEvents Panel55 As Panel
+    Friend WithEvents Panel56 As Panel
+    Friend WithEvents Panel57 As Panel
+    Friend WithEvents Panel58 As Panel
+    Friend WithEvents Panel59 As Panel
+    Friend WithEvents Panel60 As Panel
+    Friend WithEvents lkb_Genero As LinkLabel
+    Friend WithEvents lkb_TipoServico As LinkLabel
+    Friend WithEvents lkb_Tipo As LinkLabel
+    Friend WithEvents lkb_SubGrupo As LinkLabel
+    Friend WithEvents lkb_Unidade As LinkLabel
+    Friend WithEvents lkb_AtividadeEconomica As LinkLabel
+    Friend WithEvents lkb_Natureza_FUF As LinkLabel
+    Friend WithEvents lkb_Natureza_DUF As LinkLabel
+    Friend WithEvents btn_ImportarDoc As ToolStripButton
+    Friend WithEvents Panel63 As Panel
+    Friend WithEvents Panel69 As Panel
+    Friend WithEvents Panel70 As Panel
+    Friend WithEvents Panel71 As Panel
+    Friend WithEvents txt_Regra_Valor_CSLL_Retido As TextBox
+    Friend WithEvents btn_Regra_Valor_CSLL_Retido As Button
+    Friend WithEvents Label12 As Label
+    Friend WithEvents Panel62 As Panel
+    Friend WithEvents txt_Regra_Valor_CSLL As TextBox
+    Friend WithEvents btn_Regra_Valor_CSLL As Button
+    Friend WithEvents Label11 As Label
+    Friend WithEvents Panel61 As Panel
+    Friend WithEvents txt_Regra_Base_Calculo_CSLL As TextBox
+    Friend WithEvents btn_Regra_Base_Calculo_CSLL As Button
+    Friend WithEvents Label6 As Label
+    Friend WithEvents Panel64 As Panel
+    Friend WithEvents txt_Vl_Minimo_PIS_COFINS_CSLL As TextBox
+    Friend WithEvents Label15 As Label
+    Friend WithEvents Panel67 As Panel
+    Friend WithEvents cmb_Calcular_Metros_Lineares As ComboBox
+    Friend WithEvents Label25 As Label
+    Friend WithEvents Panel66 As Panel
+    Friend WithEvents cmb_Calcular_Metros_Quadrados As ComboBox
+    Friend WithEvents Label19 As Label
+    Friend WithEvents Panel65 As Panel
+    Friend WithEvents cmb_Calcular_Metros_Cubicos As ComboBox
+    Friend WithEvents Label17 As Label
+    Friend WithEvents pnlContaContabilDebito As Panel
+    Friend WithEvents txt_ContaContabilDebito As System.Windows.Forms.TextBox
+    Friend WithEvents labelContaContabilDebito As System.Windows.Forms.Label
+    Friend WithEvents btn_ContaContabilDebito As System.Windows.Forms.Button
+    Friend WithEvents lbl_ContaContabilDebito As System.Windows.Forms.Label
+    Friend WithEvents pnlContaContabilCredito As System.Windows.Forms.Panel
+End Class

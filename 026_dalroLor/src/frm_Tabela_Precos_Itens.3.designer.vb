@@ -1,0 +1,55 @@
+Partial Class frm_Tabela_Precos_Itens
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btn_LocalizarArquivo As ToolStripMenuItem
+    Friend WithEvents btn_ExemploLayout As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents btn_Exclusao_Multipla As ToolStripButton
+    Friend WithEvents lbl_Carteira As Label
+    Friend WithEvents btn_Carteira As Button
+    Friend WithEvents Label42 As Label
+    Friend WithEvents txt_Carteira As TextBox
+    Friend WithEvents Label8 As Label
+    Friend WithEvents txt_Desconto_Adicional As TextBox
+    Friend WithEvents Label74 As Label
+    Friend WithEvents Label10 As Label
+    Friend WithEvents txt_VlBase_Tabela As TextBox
+    Friend WithEvents Label11 As Label
+    Friend WithEvents txt_Desconto_Promocional As TextBox
+    Friend WithEvents Label12 As Label
+    Friend WithEvents lbl_Moeda As Label
+    Friend WithEvents btn_Moeda As Button
+    Friend WithEvents Label39 As Label
+    Friend WithEvents txt_Moeda As TextBox
+    Friend WithEvents txt_VlMinimo_Tabela As TextBox
+    Friend WithEvents Label13 As Label
+    Friend WithEvents pnl_Principal As Panel
+    Friend WithEvents stb_Usuarios As StatusStrip
+    Friend WithEvents ed_DtCadastro As ToolStripStatusLabel
+    Friend WithEvents lbl_DtCadastro As ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Cadastro As ToolStripStatusLabel
+    Friend WithEvents lbl_Usuario As ToolStripStatusLabel
+    Friend WithEvents ed_DtAtualizacao As ToolStripStatusLabel
+    Friend WithEvents lbl_DtAtualizacao As ToolStripStatusLabel
+    Friend WithEvents ed_Usuario_Atualizou As ToolStripStatusLabel
+    Friend WithEvents lbl_UsuarioAt As ToolStripStatusLabel
+    Friend WithEvents dgv_Detalhamento As DataGridView
+    Friend WithEvents lay_Item As Panel
+    Friend WithEvents Panel12 As Panel
+    Friend WithEvents Panel11 As Panel
+    Friend WithEvents Panel10 As Panel
+    Friend WithEvents Panel9 As Panel
+    Friend WithEvents Panel8 As Panel
+    Friend WithEvents Panel7 As Panel
+    Friend WithEvents Panel6 As Panel
+    Friend WithEvents Panel5 As Panel
+    Friend WithEvents Panel4 As Panel
+    Friend WithEvents Panel3 As Panel
+    Friend WithEvents Panel14 As Panel
+    Friend WithEvents Panel13 As Panel
+    Friend WithEvents btn_Excluir As ToolStripDropDownButton
+    Friend WithEvents btn_Excluir_Item As ToolStripMenuItem
+    Friend WithEvents btn_Excluir_Multiplos As ToolStripMenuItem
+    Friend WithEvents lkb_Produto As LinkLabel
+    Friend WithEvents Panel17 As Panel
+End Class

@@ -1,0 +1,54 @@
+Partial Class frm_Tabela_Precos_Manutencao
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lbl_Tabela_Preco As Label
+    Friend WithEvents btn_Tabela_Preco As Button
+    Friend WithEvents lab_Tabela_Preco As Label
+    Friend WithEvents txt_Tabela_Preco As TextBox
+    Friend WithEvents Label19 As Label
+    Friend WithEvents txt_FrPagto As TextBox
+    Friend WithEvents btn_FrPagto As Button
+    Friend WithEvents lbl_FrPagto As Label
+    Friend WithEvents lab_VlAtualizar_Para As Label
+    Friend WithEvents txt_VlAtualizar_Para As TextBox
+    Friend WithEvents txt_Tipo As TextBox
+    Friend WithEvents Label63 As Label
+    Friend WithEvents btn_Tipo As Button
+    Friend WithEvents lbl_Tipo As Label
+    Friend WithEvents txt_Fornecedor As TextBox
+    Friend WithEvents Label68 As Label
+    Friend WithEvents btn_Fornecedor As Button
+    Friend WithEvents lbl_Fornecedor As Label
+    Friend WithEvents txt_CodIdentificacao As TextBox
+    Friend WithEvents Label20 As Label
+    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
+    Friend WithEvents btn_Remover_Produto_Todas_Tabelas As ToolStripButton
+    Friend WithEvents cmb_ExibirProduto As ComboBox
+    Friend WithEvents Label14 As Label
+    Friend WithEvents CD_ITEM As DataGridViewTextBoxColumn
+    Friend WithEvents X_ATUALIZAR As DataGridViewCheckBoxColumn
+    Friend WithEvents CD_TABELA_PRECO As DataGridViewTextBoxColumn
+    Friend WithEvents DS_TABELA_PRECO As DataGridViewTextBoxColumn
+    Friend WithEvents CD_MATERIAL As DataGridViewTextBoxColumn
+    Friend WithEvents DS_MATERIAL As DataGridViewTextBoxColumn
+    Friend WithEvents DS_MATERIAL_NF As DataGridViewTextBoxColumn
+    Friend WithEvents DS_UNIDADE As DataGridViewTextBoxColumn
+    Friend WithEvents CD_IDENTIFICACAO As DataGridViewTextBoxColumn
+    Friend WithEvents CD_INTELIGENTE As DataGridViewTextBoxColumn
+    Friend WithEvents CD_CODBARRA As DataGridViewTextBoxColumn
+    Friend WithEvents CD_FORMA_PAGAMENTO As DataGridViewTextBoxColumn
+    Friend WithEvents DS_FORMA_PAGAMENTO As DataGridViewTextBoxColumn
+    Friend WithEvents VL_VENDA As DataGridViewTextBoxColumn
+    Friend WithEvents VL_CUSTO_MEDIO As DataGridViewTextBoxColumn
+    Friend WithEvents VL_MINIMO As DataGridViewTextBoxColumn
+    Friend WithEvents NR_MARGEM_SITUACAO_TRIBUTARIA As DataGridViewTextBoxColumn
+    Friend WithEvents AL_IPI As DataGridViewTextBoxColumn
+    Friend WithEvents NR_LUCRO_ESTIMADO As DataGridViewTextBoxColumn
+    Friend WithEvents NR_LUCRO_MINIMO_ESTIMADO As DataGridViewTextBoxColumn
+    Friend WithEvents DS_DESCONTO_ADICIONAL As DataGridViewTextBoxColumn
+    Friend WithEvents DS_DESCONTO_PROMOCIONAL As DataGridViewTextBoxColumn
+    Friend WithEvents PR_COMISSAO As DataGridViewTextBoxColumn
+    Friend WithEvents VL_BASE_TABELA As DataGridViewTextBoxColumn
+    Friend WithEvents VL_MARGEM As DataGridViewTextBoxColumn
+    Friend WithEvents VL_UNITARIO As DataGridViewTextBoxColumn
+End Class

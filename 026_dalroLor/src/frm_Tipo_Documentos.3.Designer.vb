@@ -1,0 +1,55 @@
+Partial Class frm_Tipo_Documentos
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Altera_Valor_Total_Item As System.Windows.Forms.ComboBox
+    Friend WithEvents lab_Nota_Importacao As System.Windows.Forms.Label
+    Friend WithEvents cmb_Nota_Importacao As System.Windows.Forms.ComboBox
+    Friend WithEvents lab_Nota_Importacao_Decreto As System.Windows.Forms.Label
+    Friend WithEvents lbl_Forma_Pagamento As System.Windows.Forms.Label
+    Friend WithEvents btn_Forma_Pagamento As System.Windows.Forms.Button
+    Friend WithEvents Label40 As System.Windows.Forms.Label
+    Friend WithEvents txt_Forma_Pagamento As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Carteira As System.Windows.Forms.Label
+    Friend WithEvents btn_Carteira As System.Windows.Forms.Button
+    Friend WithEvents Label42 As System.Windows.Forms.Label
+    Friend WithEvents txt_Carteira As System.Windows.Forms.TextBox
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Nota_Exportacao As System.Windows.Forms.ComboBox
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Estoque_Futuro As System.Windows.Forms.ComboBox
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Tipo_Devolucao As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_CME_Transferencia As System.Windows.Forms.Label
+    Friend WithEvents btn_CME_Transferencia As System.Windows.Forms.Button
+    Friend WithEvents lab_CME_Transferencia As System.Windows.Forms.Label
+    Friend WithEvents txt_CME_Transferencia As System.Windows.Forms.TextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Produtor_Rural As System.Windows.Forms.ComboBox
+    Friend WithEvents txt_Empresa As System.Windows.Forms.TextBox
+    Friend WithEvents Label67 As System.Windows.Forms.Label
+    Friend WithEvents btn_Empresa As System.Windows.Forms.Button
+    Friend WithEvents lbl_Empresa As System.Windows.Forms.Label
+    Friend WithEvents lbl_CME_Cupom_Referenciado As System.Windows.Forms.Label
+    Friend WithEvents btn_CME_Cupom_Referenciado As System.Windows.Forms.Button
+    Friend WithEvents lab_CME_Cupom_Referenciado As System.Windows.Forms.Label
+    Friend WithEvents txt_CME_Cupom_Referenciado As System.Windows.Forms.TextBox
+    Friend WithEvents pnl_Principal As System.Windows.Forms.Panel
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Simples_Remessa As System.Windows.Forms.ComboBox
+    Friend WithEvents Label73 As System.Windows.Forms.Label
+    Friend WithEvents btn_Regra_OBS_NF As System.Windows.Forms.Button
+    Friend WithEvents txt_Regra_OBS_NF As System.Windows.Forms.TextBox
+    Friend WithEvents lab_Bloquear_Edicao_Dados_Devolucao As Label
+    Friend WithEvents cmb_Bloquear_Edicao_Dados As ComboBox
+    Friend WithEvents lab_Bloquear_Edicao_Dados As Label
+    Friend WithEvents Label18 As Label
+    Friend WithEvents cmb_Exibir_Conferencia_Entrega As ComboBox
+    Friend WithEvents Label23 As Label
+    Friend WithEvents cmb_Conferencia_Produtos As ComboBox
+    Friend WithEvents Label24 As Label
+    Friend WithEvents cmb_Grade_Tributaria As ComboBox
+    Friend WithEvents btn_Detalhamento As ToolStripDropDownButton
+    Friend WithEvents btn_CFOP_Devolucao As ToolStripMenuItem
+End Class

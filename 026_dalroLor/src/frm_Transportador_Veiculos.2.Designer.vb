@@ -1,0 +1,50 @@
+Partial Class frm_Transportador_Veiculos
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents bar_Menu As ToolStrip
+    Friend WithEvents btn_Novo As ToolStripButton
+    Friend WithEvents btn_Editar As ToolStripButton
+    Friend WithEvents btn_Excluir As ToolStripButton
+    Friend WithEvents separador1 As ToolStripSeparator
+    Friend WithEvents btn_Pesquisar As ToolStripButton
+    Friend WithEvents btn_Imprimir As ToolStripButton
+    Friend WithEvents separador2 As ToolStripSeparator
+    Friend WithEvents btn_Salvar As ToolStripButton
+    Friend WithEvents btn_Cancelar As ToolStripButton
+    Friend WithEvents separador3 As ToolStripSeparator
+    Friend WithEvents btn_Ajuda As ToolStripButton
+    Friend WithEvents btn_Informacao As ToolStripButton
+    Friend WithEvents separador4 As ToolStripSeparator
+    Friend WithEvents btn_Sair As ToolStripButton
+    Friend WithEvents Label1 As Label
+    Friend WithEvents txt_Veiculo As TextBox
+    Friend WithEvents Label2 As Label
+    Friend WithEvents lbl_Cod As Label
+    Friend WithEvents lbl_Transportador As Label
+    Friend WithEvents btn_Transportador As Button
+    Friend WithEvents Label41 As Label
+    Friend WithEvents txt_Transportador As TextBox
+    Friend WithEvents Label3 As Label
+    Friend WithEvents txt_Motorista As TextBox
+    Friend WithEvents Label6 As Label
+    Friend WithEvents txt_Placa As TextBox
+    Friend WithEvents Label7 As Label
+    Friend WithEvents txt_Placa_Reboque As TextBox
+    Friend WithEvents Label10 As Label
+    Friend WithEvents txt_ANTT As TextBox
+    Friend WithEvents lbl_UFVeiculo As Label
+    Friend WithEvents btn_UFVeiculo As Button
+    Friend WithEvents Label12 As Label
+    Friend WithEvents txt_UFVeiculo As TextBox
+    Friend WithEvents lbl_UFReboque As Label
+    Friend WithEvents btn_UFReboque As Button
+    Friend WithEvents Label14 As Label
+    Friend WithEvents txt_UFReboque As TextBox
+    Friend WithEvents Label15 As Label
+    Friend WithEvents txt_AnttReboque As TextBox
+    Friend WithEvents Label11 As Label
+    Friend WithEvents txt_Marca As TextBox
+    Friend WithEvents lbl_UFReboque_Extra As Label
+    Friend WithEvents btn_UFReboque_Extra As Button
+    Friend WithEvents Label16 As Label
+End Class

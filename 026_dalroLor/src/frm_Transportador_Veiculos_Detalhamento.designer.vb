@@ -1,0 +1,51 @@
+Partial Class frm_Transportador_Veiculos_Detalhamento
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents bar_Menu As System.Windows.Forms.ToolStrip
+    Friend WithEvents btn_Novo As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Editar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Excluir As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Pesquisar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Imprimir As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Salvar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Cancelar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Ajuda As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Informacao As System.Windows.Forms.ToolStripButton
+    Friend WithEvents separador4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btn_Sair As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents txt_Veiculo As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Cod As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents txt_Motorista As System.Windows.Forms.TextBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents txt_Placa As System.Windows.Forms.TextBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents txt_Placa_Reboque As System.Windows.Forms.TextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents txt_ANTT As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_UFVeiculo As System.Windows.Forms.Label
+    Friend WithEvents btn_UFVeiculo As System.Windows.Forms.Button
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents txt_UFVeiculo As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_UFReboque As System.Windows.Forms.Label
+    Friend WithEvents btn_UFReboque As System.Windows.Forms.Button
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents txt_UFReboque As System.Windows.Forms.TextBox
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents txt_AnttReboque As System.Windows.Forms.TextBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents txt_Marca As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_UFReboque_Extra As System.Windows.Forms.Label
+    Friend WithEvents btn_UFReboque_Extra As System.Windows.Forms.Button
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents txt_UFReboque_Extra As System.Windows.Forms.TextBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents txt_AnttReboque_Extra As System.Windows.Forms.TextBox
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents txt_Placa_Reboque_Extra As System.Windows.Forms.TextBox
+End Class

@@ -1,0 +1,53 @@
+Partial Class frm_Usuarios_Acessos
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btn_Empresa As System.Windows.Forms.Button
+    Friend WithEvents txt_Empresa As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents lbl_Filial As System.Windows.Forms.Label
+    Friend WithEvents btn_Grava_Filial As System.Windows.Forms.Button
+    Friend WithEvents btn_Filial As System.Windows.Forms.Button
+    Friend WithEvents txt_Filial As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents gb_Permissoes_Baixa_Financeiro As System.Windows.Forms.GroupBox
+    Friend WithEvents cmb_Pesquisa_TitulosCR As System.Windows.Forms.ComboBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents cmb_Pesquisa_TitulosCP As System.Windows.Forms.ComboBox
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents txt_VlMaximo_BaixaCP As System.Windows.Forms.TextBox
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents txt_VlMaximo_BaixaCR As System.Windows.Forms.TextBox
+    Friend WithEvents tab_Contas_Corrente As System.Windows.Forms.TabPage
+    Friend WithEvents dgv_Conta_Corrente As System.Windows.Forms.DataGridView
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents nav_Bar_Conta_Corrente As System.Windows.Forms.BindingNavigator
+    Friend WithEvents ToolStripLabel15 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolStripButton57 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton58 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator30 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripTextBox15 As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents ToolStripSeparator31 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButton59 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton60 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_Adiciona_Conta_Corrente As System.Windows.Forms.Button
+    Friend WithEvents lbl_Conta_Corrente As System.Windows.Forms.Label
+    Friend WithEvents btn_Conta_Corrente As System.Windows.Forms.Button
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents txt_Conta_Corrente As System.Windows.Forms.TextBox
+    Friend WithEvents CD_CONTA_CORRENTE As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_CONTA_CORRENTE As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents BTN_EXCLUIR_CONTA_CORRENTE As System.Windows.Forms.DataGridViewButtonColumn
+    Friend WithEvents dgv_Empresas As System.Windows.Forms.DataGridView
+    Friend WithEvents CD_EMPRESA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_EMPRESA As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents BTN_EXCLUIR_EMPRESA As System.Windows.Forms.DataGridViewButtonColumn
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents dgv_Filial As System.Windows.Forms.DataGridView
+    Friend WithEvents CD_FILIAL As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DS_FILIAL As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents BTN_EXCLUIR_FILIAL As System.Windows.Forms.DataGridViewButtonColumn
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents dgv_Acessos_Financeiro As System.Windows.Forms.DataGridView
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,66 @@
+Partial Class frm_Usuarios_Acessos
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents X_HABILITA_CAMPOS_ESTOQUE As DataGridViewCheckBoxColumn
+    Friend WithEvents NR_DIAS_ALTERAR_DADOS_ESTOQUE As DataGridViewTextBoxColumn
+    Friend WithEvents DS_CAMPO_ORDENAR_ESTOQUE As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn5 As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn6 As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewCheckBoxColumn11 As DataGridViewCheckBoxColumn
+    Friend WithEvents DataGridViewCheckBoxColumn12 As DataGridViewCheckBoxColumn
+    Friend WithEvents DataGridViewCheckBoxColumn13 As DataGridViewCheckBoxColumn
+    Friend WithEvents DataGridViewCheckBoxColumn14 As DataGridViewCheckBoxColumn
+    Friend WithEvents DataGridViewCheckBoxColumn15 As DataGridViewCheckBoxColumn
+    Friend WithEvents Column8 As DataGridViewCheckBoxColumn
+    Friend WithEvents Column9 As DataGridViewCheckBoxColumn
+    Friend WithEvents Column10 As DataGridViewTextBoxColumn
+    Friend WithEvents X_HABILITA_CAMPOS_COMPRAS As DataGridViewCheckBoxColumn
+    Friend WithEvents NR_DIAS_ALTERAR_DADOS_COMPRA As DataGridViewTextBoxColumn
+    Friend WithEvents DS_CAMPO_ORDENAR_COMPRA As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn7 As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn8 As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewCheckBoxColumn16 As DataGridViewCheckBoxColumn
+    Friend WithEvents DataGridViewCheckBoxColumn17 As DataGridViewCheckBoxColumn
+    Friend WithEvents DataGridViewCheckBoxColumn18 As DataGridViewCheckBoxColumn
+    Friend WithEvents DataGridViewCheckBoxColumn19 As DataGridViewCheckBoxColumn
+    Friend WithEvents DataGridViewCheckBoxColumn20 As DataGridViewCheckBoxColumn
+    Friend WithEvents Column11 As DataGridViewCheckBoxColumn
+    Friend WithEvents Column12 As DataGridViewCheckBoxColumn
+    Friend WithEvents Column13 As DataGridViewTextBoxColumn
+    Friend WithEvents X_HABILITA_CAMPOS_GERENCIADOR As DataGridViewCheckBoxColumn
+    Friend WithEvents NR_DIAS_ALTERAR_DADOS_EMPRESA As DataGridViewTextBoxColumn
+    Friend WithEvents DS_CAMPO_ORDENAR_EMPRESA As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn9 As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn10 As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewCheckBoxColumn21 As DataGridViewCheckBoxColumn
+    Friend WithEvents DataGridViewCheckBoxColumn22 As DataGridViewCheckBoxColumn
+    Friend WithEvents DataGridViewCheckBoxColumn23 As DataGridViewCheckBoxColumn
+    Friend WithEvents DataGridViewCheckBoxColumn24 As DataGridViewCheckBoxColumn
+    Friend WithEvents DataGridViewCheckBoxColumn25 As DataGridViewCheckBoxColumn
+    Friend WithEvents Column14 As DataGridViewCheckBoxColumn
+    Friend WithEvents Column15 As DataGridViewCheckBoxColumn
+    Friend WithEvents Column16 As DataGridViewTextBoxColumn
+    Friend WithEvents X_HABILITA_CAMPOS_CONTABILIDADE As DataGridViewCheckBoxColumn
+    Friend WithEvents NR_DIAS_ALTERAR_DADOS_CONTABILIDADE As DataGridViewTextBoxColumn
+    Friend WithEvents DS_CAMPO_ORDENAR_CONTABILIDADE As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn11 As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn12 As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewCheckBoxColumn26 As DataGridViewCheckBoxColumn
+    Friend WithEvents DataGridViewCheckBoxColumn27 As DataGridViewCheckBoxColumn
+    Friend WithEvents DataGridViewCheckBoxColumn28 As DataGridViewCheckBoxColumn
+    Friend WithEvents DataGridViewCheckBoxColumn29 As DataGridViewCheckBoxColumn
+    Friend WithEvents DataGridViewCheckBoxColumn30 As DataGridViewCheckBoxColumn
+    Friend WithEvents Column17 As DataGridViewCheckBoxColumn
+    Friend WithEvents Column18 As DataGridViewCheckBoxColumn
+    Friend WithEvents Column19 As DataGridViewTextBoxColumn
+    Friend WithEvents X_HABILITA_CAMPOS_NFE As DataGridViewTextBoxColumn
+    Friend WithEvents NR_DIAS_ALTERAR_DADOS_NFE As DataGridViewTextBoxColumn
+    Friend WithEvents DS_CAMPO_ORDENAR_NFE As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn13 As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn14 As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewCheckBoxColumn31 As DataGridViewCheckBoxColumn
+    Friend WithEvents DataGridViewCheckBoxColumn32 As DataGridViewCheckBoxColumn
+    Friend WithEvents DataGridViewCheckBoxColumn33 As DataGridViewCheckBoxColumn
+    Friend WithEvents DataGridViewCheckBoxColumn34 As DataGridViewCheckBoxColumn
+
+End Class

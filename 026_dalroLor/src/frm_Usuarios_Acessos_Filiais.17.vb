@@ -1,0 +1,544 @@
+Imports System.ComponentModel
+Imports ADODB
+
+Partial Public Class frm_Usuarios_Acessos_Filiais
+    Inherits System.Windows.Forms.Form
+
+    Private Sub txt_CME_Validating(sender As Object, e As CancelEventArgs)
+
+        Try
+
+            If txt_CME.Text = "" Then
+                Provider_Erro(frm_Principal.ErrorProvider, txt_CME, "Código da Natureza é Obrigatório.", ErrorIconAlignment.MiddleLeft)
+                lbl_CME.Text = ""
+            Else
+
+                If txt_CME.Text = txt_DescCampo Then
+                    Exit Sub
+                End If
+
+                If IsNumeric(txt_CME.Text) Then
+
+                    frm_Principal.st_Status.Text = "Aguarde... Pesquisando Natureza de Estoque."
+                    Application.DoEvents()
+
+                    Dim SQL As String
+                    Dim rst As New ADODB.Recordset
+
+                    With rst
+                        .ActiveConnection = ConexaoBd.CnBanco
+                        .CursorLocation = ADODB.CursorLocationEnum.adUseClient
+                    End With
+
+                    SQL = "SELECT DS_CME FROM DBO.TBL_CME WHERE CD_CME = " & txt_CME.Text
+
+                    Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Name, 0, rst, SQL)
+
+                    SQL = String.Empty
+
+                    If rst.RecordCount = 0 Then
+                        Provider_Erro(frm_Principal.ErrorProvider, txt_CME, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
+                        e.Cancel = True
+                    Else
+                        With rst
+                            lbl_CME.Text = .Fields("DS_CME").Value
+
+                            Provider_Erro(frm_Principal.ErrorProvider, txt_CME, "", ErrorIconAlignment.MiddleLeft)
+                        End With
+                    End If
+
+                    rst.Close()
+                    rst = Nothing
+                Else
+                    lbl_CME.Text = ""
+                    Provider_Erro(frm_Principal.ErrorProvider, txt_CME, "Código da Natureza é Obrigatório.", ErrorIconAlignment.MiddleLeft)
+                End If
+            End If
+
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
+        End Try
+
+    End Sub
+
+    Private Sub btn_CME_Click(sender As Object, e As EventArgs)
+
+        frm_Nome = Name
+        Centra_Pesquisa(frm_PesqCME, "frm_CME", False, False)
+
+    End Sub
+
+    Private Sub btn_Grava_Natureza_Click(sender As Object, e As EventArgs)
+
+        Try
+
+            If IsNumeric(txt_CME.Text) Then
+
+                If Busca_Count("TBL_USUARIOS_ACESSOS_NATUREZA_ESTOQUE", "CD_CME = " & txt_CME.Text & " AND CD_CODUSUARIO = " & frm_Usuarios.lbl_Cod.Text) > 0 Then
+
+                    MsgBox("Já Existe uma Natureza Configurada com o Código Atual.", vbExclamation, My.Application.Info.Title)
+
+                    Exit Sub
+
+                End If
+
+                frm_Principal.st_Status.Text = "Aguarde... Gravando Natureza de Estoque."
+                Application.DoEvents()
+
+                With ConexaoBd.CnBanco
+
+                    .Execute("INSERT INTO DBO.TBL_USUARIOS_ACESSOS_NATUREZA_ESTOQUE " &
+                             "(    CD_CODUSUARIO, " &
+                             "                    CD_CME, " &
+                             "                  DS_CME" &
+                             ")" &
+                             "VALUES " &
+                             "                                               " & "(" & frm_Usuarios.lbl_Cod.Text & ", " & txt_CME.Text & ", '" & Replace(lbl_CME.Text, "'", "''") & "')")
+                End With
+
+                Carrega_Grid_Natureza_Estoque()
+
+            End If
+
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
+        End Try
+
+    End Sub
+
+    Private Sub dgv_Natureza_Estoque_CellContentClick(sender As Object, e As DataGridViewCellEventArgs)
+
+        Try
+
+            If dgv_Natureza_Estoque.Columns(e.ColumnIndex).Name = "BTN_EXCLUIR_NATUREZA_ESTOQUE" Then
+
+                If MsgBox("CONFIRMA REMOVER NATUREZA " & dgv_Natureza_Estoque.CurrentRow.Cells(0).Value & " ?", vbQuestion + vbYesNo, My.Application.Info.Title) = MsgBoxResult.No Then
+                    Exit Sub
+                End If
+
+                frm_Principal.st_Status.Text = "Aguarde... Excluindo Natureza de Estoque."
+                Application.DoEvents()
+
+                With ConexaoBd.CnBanco
+                    .Execute("DELETE FROM DBO.TBL_USUARIOS_ACESSOS_NATUREZA_ESTOQUE WHERE CD_CME = " & dgv_Natureza_Estoque.CurrentRow.Cells(0).Value & " AND CD_CODUSUARIO = " & frm_Usuarios.lbl_Cod.Text)
+                End With
+
+                Carrega_Grid_Natureza_Estoque()
+
+            End If
+
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
+        End Try
+
+    End Sub
+
+    Private Sub dgv_Acessos_Faturamento_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs)
+
+        If DirectCast(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
+
+            AddHandler e.Control.KeyPress, New KeyPressEventHandler(AddressOf Grid_Numeros)
+
+        End If
+
+    End Sub
+
+    Private Sub dgv_Acessos_Administracao_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs)
+
+        If DirectCast(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
+
+            AddHandler e.Control.KeyPress, New KeyPressEventHandler(AddressOf Grid_Numeros)
+
+        End If
+
+    End Sub
+
+    Private Sub dgv_Acessos_Agricola_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs)
+
+        If DirectCast(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
+
+            AddHandler e.Control.KeyPress, New KeyPressEventHandler(AddressOf Grid_Numeros)
+
+        End If
+
+    End Sub
+
+    Private Sub dgv_Acessos_Compras_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs)
+
+        If DirectCast(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
+
+            AddHandler e.Control.KeyPress, New KeyPressEventHandler(AddressOf Grid_Numeros)
+
+        End If
+
+    End Sub
+
+    Private Sub dgv_Acessos_Contabilidade_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs)
+
+        If DirectCast(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
+
+            AddHandler e.Control.KeyPress, New KeyPressEventHandler(AddressOf Grid_Numeros)
+
+        End If
+
+    End Sub
+
+    Private Sub dgv_Acessos_CTE_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs)
+
+        If DirectCast(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
+
+            AddHandler e.Control.KeyPress, New KeyPressEventHandler(AddressOf Grid_Numeros)
+
+        End If
+
+    End Sub
+
+    Private Sub dgv_Acessos_Estoque_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs)
+
+        If DirectCast(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
+
+            AddHandler e.Control.KeyPress, New KeyPressEventHandler(AddressOf Grid_Numeros)
+
+        End If
+
+    End Sub
+
+    Private Sub dgv_Acessos_Exportacao_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs)
+
+        If DirectCast(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
+
+            AddHandler e.Control.KeyPress, New KeyPressEventHandler(AddressOf Grid_Numeros)
+
+        End If
+
+    End Sub
+
+    Private Sub dgv_Acessos_Financeiro_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs)
+
+        If DirectCast(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
+
+            AddHandler e.Control.KeyPress, New KeyPressEventHandler(AddressOf Grid_Numeros)
+
+        End If
+
+    End Sub
+
+    Private Sub dgv_Acessos_Gerenciador_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs)
+
+        If DirectCast(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
+
+            AddHandler e.Control.KeyPress, New KeyPressEventHandler(AddressOf Grid_Numeros)
+
+        End If
+
+    End Sub
+
+    Private Sub dgv_Acessos_NFE_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs)
+
+        If DirectCast(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
+
+            AddHandler e.Control.KeyPress, New KeyPressEventHandler(AddressOf Grid_Numeros)
+
+        End If
+
+    End Sub
+
+    Private Sub txt_Empresa_GotFocus(sender As Object, e As EventArgs)
+        ComFocus(Me, txt_Empresa, "Código da Empresa.", 1)
+    End Sub
+
+    Private Sub txt_Empresa_LostFocus(sender As Object, e As EventArgs)
+        SemFocus(Me, txt_Empresa, 1)
+    End Sub
+
+    Private Sub txt_Empresa_KeyPress(sender As Object, e As KeyPressEventArgs)
+
+        e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
+
+    End Sub
+
+    Private Sub txt_Empresa_KeyDown(sender As Object, e As KeyEventArgs)
+
+        Try
+
+            If e.KeyCode = Cd_Campo_Pesq Then
+                btn_Empresa_Click(sender, e)
+            End If
+
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
+        End Try
+
+    End Sub
+
+    Private Sub txt_Empresa_Validating(sender As Object, e As CancelEventArgs)
+
+        Try
+
+            If txt_Empresa.Text = "" Then
+                Provider_Erro(frm_Principal.ErrorProvider, txt_Empresa, "Código da Empresa é Obrigatório.", ErrorIconAlignment.MiddleLeft)
+                lbl_Empresa.Text = ""
+            Else
+
+                If txt_Empresa.Text = txt_DescCampo Then
+                    Exit Sub
+                End If
+
+                If IsNumeric(txt_Empresa.Text) Then
+
+                    frm_Principal.st_Status.Text = "Aguarde... Pesquisando Empresa."
+                    Application.DoEvents()
+
+                    Dim SQL As String
+                    Dim rst As New ADODB.Recordset
+
+                    With rst
+                        .ActiveConnection = ConexaoBd.CnBanco
+                        .CursorLocation = ADODB.CursorLocationEnum.adUseClient
+                    End With
+
+                    SQL = "SELECT CD_EMPRESA, DS_EMPRESA FROM DBO.TBL_EMPRESAS WHERE CD_EMPRESA = " & txt_Empresa.Text
+
+                    Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Name, 0, rst, SQL)
+
+                    SQL = String.Empty
+
+                    If rst.RecordCount = 0 Then
+                        Provider_Erro(frm_Principal.ErrorProvider, txt_Empresa, "Nenhuma Empresa com este Código.", ErrorIconAlignment.MiddleLeft)
+                        e.Cancel = True
+                    Else
+                        With rst
+                            lbl_Empresa.Text = .Fields("DS_EMPRESA").Value
+
+                            Provider_Erro(frm_Principal.ErrorProvider, txt_Empresa, "", ErrorIconAlignment.MiddleLeft)
+                        End With
+                    End If
+
+                    rst.Close()
+                    rst = Nothing
+                Else
+                    lbl_Empresa.Text = ""
+                    Provider_Erro(frm_Principal.ErrorProvider, txt_Empresa, "Código da Empresa é Obrigatório.", ErrorIconAlignment.MiddleLeft)
+                End If
+
+            End If
+
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
+        End Try
+
+    End Sub
+
+    Private Sub btn_Empresa_Click(sender As Object, e As EventArgs)
+        Try
+            frm_Nome = Name
+            Centra_Pesquisa(frm_PesqEmpresa, "frm_Empresa", False, False)
+
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
+        End Try
+    End Sub
+
+    Private Sub txt_Filial_GotFocus(sender As Object, e As EventArgs)
+        ComFocus(Me, txt_Filial, "Código da Filial.", 1)
+    End Sub
+
+    Private Sub txt_Filial_LostFocus(sender As Object, e As EventArgs)
+        SemFocus(Me, txt_Filial, 1)
+    End Sub
+
+    Private Sub txt_Filial_KeyPress(sender As Object, e As KeyPressEventArgs)
+
+        e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
+
+    End Sub
+
+    Private Sub txt_Filial_KeyDown(sender As Object, e As KeyEventArgs)
+
+        Try
+
+            If e.KeyCode = Cd_Campo_Pesq Then
+                btn_Filial_Click(sender, e)
+            End If
+
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
+        End Try
+
+    End Sub
+
+    Private Sub txt_Filial_Validating(sender As Object, e As CancelEventArgs)
+
+        Try
+
+            If txt_Filial.Text = "" Then
+                Provider_Erro(frm_Principal.ErrorProvider, txt_Filial, "Código da Filial é Obrigatório.", ErrorIconAlignment.MiddleLeft)
+                lbl_Filial.Text = ""
+            Else
+
+                If txt_Filial.Text = txt_DescCampo Then
+                    Exit Sub
+                End If
+
+                If IsNumeric(txt_Filial.Text) Then
+
+                    frm_Principal.st_Status.Text = "Aguarde... Pesquisando Filial."
+                    Application.DoEvents()
+
+                    Dim SQL As String
+                    Dim rst As New ADODB.Recordset
+
+                    With rst
+                        .ActiveConnection = ConexaoBd.CnBanco
+                        .CursorLocation = ADODB.CursorLocationEnum.adUseClient
+                    End With
+
+                    SQL = "SELECT DS_FILIAL FROM DBO.TBL_EMPRESAS_FILIAIS WHERE CD_FILIAL = " & txt_Filial.Text
+
+                    Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Name, 0, rst, SQL)
+
+                    SQL = String.Empty
+
+                    If rst.RecordCount = 0 Then
+                        Provider_Erro(frm_Principal.ErrorProvider, txt_Filial, "Nenhuma Filial com este Código", ErrorIconAlignment.MiddleLeft)
+                        e.Cancel = True
+                    Else
+                        With rst
+                            lbl_Filial.Text = .Fields("DS_FILIAL").Value
+
+                            Provider_Erro(frm_Principal.ErrorProvider, txt_Filial, "", ErrorIconAlignment.MiddleLeft)
+                        End With
+                    End If
+
+                    rst.Close()
+                    rst = Nothing
+                Else
+                    lbl_Filial.Text = ""
+                    Provider_Erro(frm_Principal.ErrorProvider, txt_Filial, "Código da Filial é Obrigatório.", ErrorIconAlignment.MiddleLeft)
+                End If
+
+            End If
+
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
+        End Try
+
+    End Sub
+
+    Private Sub btn_Filial_Click(sender As Object, e As EventArgs)
+        Try
+            frm_Nome = Name
+            Centra_Pesquisa(frm_PesqFilial, "frm_Filial", False, False)
+
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
+        End Try
+    End Sub
+
+    Private Sub btn_Grava_Filial_Click(sender As Object, e As EventArgs)
+
+        Try
+
+            If IsNumeric(txt_Filial.Text) Then
+
+                If Busca_Count("TBL_USUARIOS_ACESSOS_FILIAIS", "CD_FILIAL = " & txt_Filial.Text & " AND CD_USUARIO = " & frm_Usuarios.lbl_Cod.Text) > 0 Then
+
+                    MsgBox("Já Existe uma Filial Configurada com o Código Atual.", vbExclamation, My.Application.Info.Title)
+
+                    Exit Sub
+
+                End If
+
+                frm_Principal.st_Status.Text = "Aguarde... Gravando Acesso da Filial."
+                Application.DoEvents()
+
+                With ConexaoBd.CnBanco
+
+                    .Execute("INSERT INTO DBO.TBL_USUARIOS_ACESSOS_FILIAIS " &
+                             "(    CD_USUARIO, " &
+                             "                       CD_FILIAL, " &
+                             "                  DS_FILIAL              " &
+                             ")" &
+                             "VALUES " &
+                             "                                      " & "(" & frm_Usuarios.lbl_Cod.Text & ", " & txt_Filial.Text & ", '" & Replace(lbl_Filial.Text, "'", "''") & "')")
+                End With
+
+                Carrega_Grid_Filial()
+
+
+            End If
+
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
+        End Try
+
+    End Sub
+
+    Private Sub dgv_Filial_CellContentClick(sender As Object, e As DataGridViewCellEventArgs)
+
+        Try
+
+
+            If dgv_Filial.Columns(e.ColumnIndex).Name = "BTN_EXCLUIR_FILIAL" Then
+
+                If MsgBox("CONFIRMA REMOVER ACESSO A FILIAL " & dgv_Filial.CurrentRow.Cells(0).Value & " ?", vbQuestion + vbYesNo, My.Application.Info.Title) = MsgBoxResult.No Then
+                    Exit Sub
+                End If
+
+
+                frm_Principal.st_Status.Text = "Aguarde... Excluindo Acesso a Filial."
+                Application.DoEvents()
+
+                With ConexaoBd.CnBanco
+                    .Execute("DELETE FROM DBO.TBL_USUARIOS_ACESSOS_FILIAIS WHERE CD_FILIAL = " & dgv_Filial.CurrentRow.Cells(0).Value & " AND CD_USUARIO = " & frm_Usuarios.lbl_Cod.Text)
+                End With
+
+                Carrega_Grid_Filial()
+
+            End If
+
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
+        End Try
+
+    End Sub
+
+    Private Sub btn_Grava_Empresa_Click(sender As Object, e As EventArgs)
+
+        Try
+
+            If IsNumeric(txt_Empresa.Text) Then
+
+                If Busca_Count("TBL_USUARIOS_ACESSOS_EMPRESAS", "CD_EMPRESA = " & txt_Empresa.Text & " AND CD_USUARIO = " & frm_Usuarios.lbl_Cod.Text) > 0 Then
+
+                    MsgBox("Já Existe uma Empresa Configurada com o Código Atual.", vbExclamation, My.Application.Info.Title)
+
+                    Exit Sub
+
+                End If
+
+                frm_Principal.st_Status.Text = "Aguarde... Gravando Acesso Empresa."
+                Application.DoEvents()
+
+                With ConexaoBd.CnBanco
+
+                    .Execute("INSERT INTO DBO.TBL_USUARIOS_ACESSOS_EMPRESAS " &
+                             "(    CD_USUARIO, " &
+                             "                       CD_EMPRESA, " &
+                             "                  DS_EMPRESA" &
+                             ")" &
+                             "VALUES " &
+                             "                                        " & "(" & frm_Usuarios.lbl_Cod.Text & ", " & txt_Empresa.Text & ", '" & Replace(lbl_Empresa.Text, "'", "''") & "')")
+                End With
+
+                Carrega_Grid_Empresa()
+
+            End If
+
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
+        End Try
+
+    End Sub
+
+End Class

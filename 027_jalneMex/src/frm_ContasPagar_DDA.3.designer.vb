@@ -1,0 +1,4 @@
+Partial Class frm_ContasPagar_DDA
+    Inherits System.Windows.Forms.Form
+
+End Class

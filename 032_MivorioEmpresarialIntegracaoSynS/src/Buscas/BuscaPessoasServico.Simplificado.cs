@@ -1,0 +1,61 @@
+using System;
+using System.Text.RegularExpressions;
+using Mivorio.Empresarial.BD;
+using Mivorio.Empresarial.BD.Tabelas;
+using Mivorio.Empresarial.IntegracaoSyn.Resources;
+using Mivorio.Empresarial.Utilitarios;
+using Mivorio.IntegracaoSyn.Entidades;
+using Mivorio.IntegracaoSyn.Entidades.Enumeradores;
+using Mivorio.IntegracaoSyn.Entidades.Lancamentos.Base;
+
+namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas;
+
+public partial class BuscaPessoasServico
+{
+    private readonly BancoContextoBase _contexto;
+
+    public BuscaPessoasServico(BancoContextoBase contexto)
+    {
+        _contexto = contexto;
+    }
+
+    /// <summary>
+    /// Maps an entity and its city to the integration person. A document with more than 11 digits
+    /// is a CNPJ, otherwise a CPF. Passing "12.345.678/0001-90" gives 14 digits, so CNPJ.
+    /// </summary>
+    private Pessoa Criar(Entidade entidade, Cidade cidade, AtividadeFederal atividadeFederal)
+    {
+        var entidadeRetorno = new Pessoa
+        {
+            NomePessoa = entidade.Nome,
+            TipoInscricaoFederal = UtilitarioTexto.RemoverFormatacaoCnpjCpf(entidade.NumeroCPFCNPJ ?? "").Length > 11 ? TipoInscricaoFederal.Cnpj : TipoInscricaoFederal.Cpf,
+            InscricaoFederal = entidade.NumeroCPFCNPJ,
+            CodigoRais = cidade.CodigoRais.ToString(),
+            AtividadeFederal = atividadeFederal?.NumeroCnae,
+            Suframa = entidade?.Suframa,
+            AliquotaSimplesNacional = 0.00m,
+            InscricaoProdutor = entidade?.NumeroInscricaoProdutor,
+            ProdutorRural = entidade.ProdutorRural,
+            Cep = FiltrarApenasNumeros(entidade.CEP).Substring(0, 2) + "." + FiltrarApenasNumeros(entidade.CEP).Substring(2, 3) + "-" + FiltrarApenasNumeros(entidade.CEP).Substring(5, 3),
+            Bairro = entidade.Bairro,
+            Telefone = (string.IsNullOrEmpty(entidade.Telefone)) ? 0 : int.Parse(FiltrarApenasNumeros(entidade.Telefone).Length > 8 ? FiltrarApenasNumeros(entidade.Telefone).Substring(0, 8) : FiltrarApenasNumeros(entidade.Telefone)),
+            Ddd = int.Parse(string.IsNullOrEmpty(entidade.NumeroDdd) ? "0" : entidade.NumeroDdd),
+            Complemento = entidade.DescricaoComplemento,
+            Email = entidade.Email,
+            Endereco = entidade.Endereco,
+            Logradouro = entidade?.Logradouro,
+            InscricaoEstadual = entidade.InscricaoEstadual,
+            NumeroEndereco = entidade.NumeroEndereco ?? 0,
+            InscricaoMunicipal = entidade.InscricaoMunicipal,
+            SiglaEstado = cidade?.Uf,
+            PaginaInternet = entidade.Site ?? ""
+        };
+
+        return entidadeRetorno;
+    }
+
+    /// <summary>
+    /// Throws on null, because ToString is called on the value.
+    /// </summary>
+    private string FiltrarApenasNumeros<T>(T dado) => new Regex("[^0-9]").Replace(dado.ToString(), "");
+}

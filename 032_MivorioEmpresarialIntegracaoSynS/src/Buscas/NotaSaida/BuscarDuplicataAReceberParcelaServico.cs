@@ -1,0 +1,33 @@
+using Mivorio.IntegracaoSyn.Entidades.Lancamentos.Base;
+using Mivorio.Empresarial.BD;
+using Mivorio.Empresarial.BD.Tabelas;
+using Mivorio.Empresarial.IntegracaoSyn.Servicos.IntegradoraSyn;
+using Mivorio.Empresarial.IntegracaoSyn.Servicos.Validacoes;
+using Mivorio.Empresarial.IntegracaoSyn.Validacoes;
+
+namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.NotaSaida
+{
+    /// <summary>
+    /// Builds receivable instalment segments from a sales invoice.
+    /// </summary>
+    public class BuscarDuplicataAReceberParcelaServico
+    {
+        private readonly BancoContextoBase _contexto;
+
+        public BuscarDuplicataAReceberParcelaServico(BancoContextoBase contexto)
+        {
+            _contexto = contexto;
+        }
+
+        private DuplicataParcelaSegmento CriarDuplicatasParcelasAPagar(NotaFiscal nota, NotaFiscalParcela parcela)
+        {
+            return new DuplicataParcelaSegmento()
+            {
+                DuplicatasPagar = int.Parse(nota.NumeroDocumento),
+                NumeroParcela = parcela.NumeroParcela.ToString().PadLeft(3, '0'),
+                DataVencimento = parcela.DataVencimento,
+                ValorParcela = parcela.ValorParcela
+            };
+        }
+    }
+}

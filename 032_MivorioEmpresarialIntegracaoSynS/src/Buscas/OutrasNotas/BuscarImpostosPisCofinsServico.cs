@@ -1,0 +1,61 @@
+using System.Text.RegularExpressions;
+using Mivorio.Empresarial.BD;
+using Mivorio.Empresarial.BD.Enumeradores;
+using Mivorio.Empresarial.BD.Tabelas;
+using Mivorio.IntegracaoSyn.Entidades.Lancamentos;
+using Mivorio.IntegracaoSyn.Entidades.Lancamentos.Base;
+
+namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.OutrasNotas
+{
+    /// <summary>
+    /// Builds the federal PIS/COFINS line for one invoice item.
+    /// </summary>
+    public class BuscarImpostosPisCofinsServico
+    {
+        private readonly BancoContextoBase _contexto;
+
+        public BuscarImpostosPisCofinsServico(BancoContextoBase contexto)
+        {
+            _contexto = contexto;
+        }
+
+        private ImpostoFederal Criar(OutrasNotasItens itens, FormaPagamento formaPagamento, Material material,
+            NaturezaMaterial cme)
+        {
+            var impostoFederal = new ImpostoFederal
+            {
+                Sequencia = itens.CodigoItem,
+                CodigoProduto = itens.CodigoProduto.ToString(),
+                CodigoCfop = int.Parse(new Regex(@"[^0-9]").Replace(itens.DescricaoCfop, "") +
+                                       (formaPagamento.TipoPagamento == TipoPagamento.AVista
+                                           ? cme.DescricaoExtensaoContabilVista
+                                           : cme.DescricaoExtensaoContabil)),
+                ReceitaPisCofins = itens.ValorTotal,
+                BaseCalculoPisCofins = itens.ValorBasePisCofins,
+                Quantidade = itens.Quantidade,
+                CodigoSituacaoTributariaPis = itens.CodigoSituacaoTributariaPis,
+                AliquotaPis = itens.AliquotaPis,
+                ValorPis = itens.ValorPis,
+                TipoCreditoPis = ValidarTipoCreditoCofins(material, cme),
+                CodigoSituacaoTributariaCofins = itens.CodigoSituacaoTributariaCofins,
+                AliquotaCofins = itens.AliquotaCofins,
+                ValorCofins = itens.ValorCofins,
+                TipoCreditoCofins = ValidarTipoCreditoCofins(material, cme)
+            };
+
+            return impostoFederal;
+        }
+
+        /// <summary>
+        /// On entry transactions the material's credit code wins and the nature's is the fallback.
+        /// On any other transaction the debit codes are used in the same order.
+        /// </summary>
+        private string ValidarTipoCreditoCofins(Material material, NaturezaMaterial natureza)
+        {
+            if (natureza.CodigoTransacao == ETransacaoNatureza.Entrada)
+                return material.CodigoTabelaSpedtipoCreditoPisCofins ?? natureza.CodigoTabelaSpedTipoCreditoPisCofins;
+
+            return material.CodigoTabelaSpedtipoDeditoPisCofins ?? natureza.CodigoTabelaSpedTipoDebitoPisCofins;
+        }
+    }
+}

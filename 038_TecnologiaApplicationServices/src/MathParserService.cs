@@ -1,0 +1,15 @@
+using Tecnologia.Application.Interfaces;
+using Tecnologia.Infra.Framework.LifecycleAbstractions;
+using org.mariuszgromada.math.mxparser;
+
+namespace Tecnologia.Application.Services
+{
+    public class MathParserService : IMathParserService, IScopedDependency
+    {
+        public double Resolve(string expression)
+        {
+            var e = new Expression(expression);
+            return e.calculate();
+        }
+    }
+}
