@@ -267,7 +267,7 @@ Public Class frm_Recalcula_Lancamentos_Contabeis
                 ' exclusion in Recalcular_Lancamentos_Contabeis.
                 Dim OrigensDeRequisicoes As List(Of OrigemDoLancamento) =
                         New List(Of OrigemDoLancamento) _
-                            From {OrigemDoLancamento.Requisicoes}
+                            From {OrigemDoLancamento.RequisicaoDeContabilizacao}
 
                 CnBanco.Execute("DELETE FROM DBO.TBL_CONTABIL_LANCAMENTOS_CTB WHERE (CD_ORIGEM = 51) " & FiltroLancamentosContabil)
                 Call Recalcular_Lancamentos_Contabeis("Requisições", "DBO.TBL_REQUISICAO", "CD_REQUISICAO", OrigensDeRequisicoes)
@@ -1249,7 +1249,7 @@ Public Class frm_Recalcula_Lancamentos_Contabeis
                     ' The origin list passed in decides the path. Requisitions are keyed by
                     ' CD_REQUISICAO. Other notes are keyed by CD_NOTA and split into entry or exit
                     ' by their document type.
-                    If Origens.Where(Function(o) o = OrigemDoLancamento.Requisicoes).Count() > 0 Then ' Contabiliza requisições
+                    If Origens.Where(Function(o) o = OrigemDoLancamento.RequisicaoDeContabilizacao).Count() > 0 Then ' Contabiliza requisições
                         Call New jalneMex.Contabilizacao.Contabilizacao(CnBanco, jalneMex.Contabilizacao.OrigemContabilizacao.REQUISICOES, TbCont!CD_REQUISICAO, True, chk_LimparLancamentosInformadosManualmente.Checked).ProcessarLancamento()
                     ElseIf Origens.Where(Function(o) o = OrigemDoLancamento.OutrasNotasEntrada OrElse o = OrigemDoLancamento.OutrasNotasSaida).Count() > 0 Then ' Contabiliza outras notas
                         ' One lookup of the document type per row. Only a CD_OPERACAO of "1", once
