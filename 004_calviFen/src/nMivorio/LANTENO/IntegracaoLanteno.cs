@@ -1,4 +1,4 @@
-using nMivorio.LANTENO.IntegracaoCCQWS;
+using calviFen.LANTENO.IntegracaoCCQWS;
 using System;
 using System.Text;
 

@@ -687,4 +687,420 @@ namespace calviFen.LANTENO.IntegracaoCCQWS {
             return false;
         }
     }
+
+    
+    /// <remarks/>
+    [System.Xml.Serialization.SoapTypeAttribute(Namespace="urn:WebservicesControllerwsdl")]
+    public partial class PersonClientCreate {
+        public string inscfederal;
+        public string nome;
+        public int revenda;
+        public string tpinscfederal;
+        public string cidade;
+        public string uf;
+        public string bairro;
+        public string logradouro;
+        public int numero;
+        public string cep;
+        public string complemento;
+        public string status;
+    }
+    
+    /// <remarks/>
+    [System.Xml.Serialization.SoapTypeAttribute(Namespace="urn:WebservicesControllerwsdl")]
+    public partial class PersonClientUpdate {
+        public string nome;
+        public int revenda;
+        public string cidade;
+        public string uf;
+        public string bairro;
+        public string logradouro;
+        public string cep;
+        public int numero;
+        public string complemento;
+    }
+    
+    /// <remarks/>
+    [System.Xml.Serialization.SoapTypeAttribute(Namespace="urn:WebservicesControllerwsdl")]
+    public partial class PersonContact {
+    }
+    
+    /// <remarks/>
+    [System.Xml.Serialization.SoapTypeAttribute(Namespace="urn:WebservicesControllerwsdl")]
+    public partial class KeyValuePair {
+        public string key;
+        public string value;
+    }
+    
+    /// <remarks/>
+    [System.Xml.Serialization.SoapTypeAttribute(Namespace="urn:WebservicesControllerwsdl")]
+    public partial class ClientLicense {
+        public int produto;
+        public bool status;
+        public int idmivorio;
+    }
+    
+    /// <remarks/>
+    [System.Xml.Serialization.SoapTypeAttribute(Namespace="urn:WebservicesControllerwsdl")]
+    public partial class MensagemRetorno {
+        public string Codigo;
+        public string Mensagem;
+    }    
+    /// <remarks/>
+    public delegate void ObterChavePublicaCompletedEventHandler(object sender, ObterChavePublicaCompletedEventArgs e);
+    
+    /// <remarks/>
+    public partial class ObterChavePublicaCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        
+        private object[] results;
+        
+        internal ObterChavePublicaCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) : 
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+        
+        /// <remarks/>
+        public string Result {
+            get {
+                this.RaiseExceptionIfNecessary();
+                return ((string)(this.results[0]));
+            }
+        }
+    }    
+    /// <remarks/>
+    public delegate void CriarClienteCompletedEventHandler(object sender, CriarClienteCompletedEventArgs e);
+    
+    /// <remarks/>
+    public partial class CriarClienteCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        
+        private object[] results;
+        
+        internal CriarClienteCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) : 
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+        
+        /// <remarks/>
+        public int Result {
+            get {
+                this.RaiseExceptionIfNecessary();
+                return ((int)(this.results[0]));
+            }
+        }
+    }    
+    /// <remarks/>
+    public delegate void AtualizarClienteCompletedEventHandler(object sender, AtualizarClienteCompletedEventArgs e);
+    
+    /// <remarks/>
+    public partial class AtualizarClienteCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        
+        private object[] results;
+        
+        internal AtualizarClienteCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) : 
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+        
+        /// <remarks/>
+        public MensagemRetorno Result {
+            get {
+                this.RaiseExceptionIfNecessary();
+                return ((MensagemRetorno)(this.results[0]));
+            }
+        }
+    }    
+    /// <remarks/>
+    public delegate void GetChaveClienteCompletedEventHandler(object sender, GetChaveClienteCompletedEventArgs e);
+    
+    /// <remarks/>
+    public partial class GetChaveClienteCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        
+        private object[] results;
+        
+        internal GetChaveClienteCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) : 
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+        
+        /// <remarks/>
+        public int Result {
+            get {
+                this.RaiseExceptionIfNecessary();
+                return ((int)(this.results[0]));
+            }
+        }
+    }    
+    /// <remarks/>
+    public delegate void AtivarClienteCompletedEventHandler(object sender, AtivarClienteCompletedEventArgs e);
+    
+    /// <remarks/>
+    public partial class AtivarClienteCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        
+        private object[] results;
+        
+        internal AtivarClienteCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) : 
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+        
+        /// <remarks/>
+        public MensagemRetorno Result {
+            get {
+                this.RaiseExceptionIfNecessary();
+                return ((MensagemRetorno)(this.results[0]));
+            }
+        }
+    }    
+    /// <remarks/>
+    public delegate void DesativarClienteCompletedEventHandler(object sender, DesativarClienteCompletedEventArgs e);
+    
+    /// <remarks/>
+    public partial class DesativarClienteCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        
+        private object[] results;
+        
+        internal DesativarClienteCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) : 
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+        
+        /// <remarks/>
+        public MensagemRetorno Result {
+            get {
+                this.RaiseExceptionIfNecessary();
+                return ((MensagemRetorno)(this.results[0]));
+            }
+        }
+    }    
+    /// <remarks/>
+    public delegate void AtualizarContatosClienteCompletedEventHandler(object sender, AtualizarContatosClienteCompletedEventArgs e);
+    
+    /// <remarks/>
+    public partial class AtualizarContatosClienteCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        
+        private object[] results;
+        
+        internal AtualizarContatosClienteCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) : 
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+        
+        /// <remarks/>
+        public MensagemRetorno Result {
+            get {
+                this.RaiseExceptionIfNecessary();
+                return ((MensagemRetorno)(this.results[0]));
+            }
+        }
+    }    
+    /// <remarks/>
+    public delegate void VerificarClienteCompletedEventHandler(object sender, VerificarClienteCompletedEventArgs e);
+    
+    /// <remarks/>
+    public partial class VerificarClienteCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        
+        private object[] results;
+        
+        internal VerificarClienteCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) : 
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+        
+        /// <remarks/>
+        public MensagemRetorno Result {
+            get {
+                this.RaiseExceptionIfNecessary();
+                return ((MensagemRetorno)(this.results[0]));
+            }
+        }
+    }    
+    /// <remarks/>
+    public delegate void ValidarUsuarioCompletedEventHandler(object sender, ValidarUsuarioCompletedEventArgs e);
+    
+    /// <remarks/>
+    public partial class ValidarUsuarioCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        
+        private object[] results;
+        
+        internal ValidarUsuarioCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) : 
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+        
+        /// <remarks/>
+        public MensagemRetorno Result {
+            get {
+                this.RaiseExceptionIfNecessary();
+                return ((MensagemRetorno)(this.results[0]));
+            }
+        }
+    }    
+    /// <remarks/>
+    public delegate void VerificarUsuarioCompletedEventHandler(object sender, VerificarUsuarioCompletedEventArgs e);
+    
+    /// <remarks/>
+    public partial class VerificarUsuarioCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        
+        private object[] results;
+        
+        internal VerificarUsuarioCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) : 
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+        
+        /// <remarks/>
+        public MensagemRetorno Result {
+            get {
+                this.RaiseExceptionIfNecessary();
+                return ((MensagemRetorno)(this.results[0]));
+            }
+        }
+    }    
+    /// <remarks/>
+    public delegate void CriarUsuarioCompletedEventHandler(object sender, CriarUsuarioCompletedEventArgs e);
+    
+    /// <remarks/>
+    public partial class CriarUsuarioCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        
+        private object[] results;
+        
+        internal CriarUsuarioCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) : 
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+        
+        /// <remarks/>
+        public MensagemRetorno Result {
+            get {
+                this.RaiseExceptionIfNecessary();
+                return ((MensagemRetorno)(this.results[0]));
+            }
+        }
+    }    
+    /// <remarks/>
+    public delegate void VincularPermissaoCompletedEventHandler(object sender, VincularPermissaoCompletedEventArgs e);
+    
+    /// <remarks/>
+    public partial class VincularPermissaoCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        
+        private object[] results;
+        
+        internal VincularPermissaoCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) : 
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+        
+        /// <remarks/>
+        public MensagemRetorno Result {
+            get {
+                this.RaiseExceptionIfNecessary();
+                return ((MensagemRetorno)(this.results[0]));
+            }
+        }
+    }    
+    /// <remarks/>
+    public delegate void ListarPerfilAcessoCompletedEventHandler(object sender, ListarPerfilAcessoCompletedEventArgs e);
+    
+    /// <remarks/>
+    public partial class ListarPerfilAcessoCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        
+        private object[] results;
+        
+        internal ListarPerfilAcessoCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) : 
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+        
+        /// <remarks/>
+        public string Result {
+            get {
+                this.RaiseExceptionIfNecessary();
+                return ((string)(this.results[0]));
+            }
+        }
+    }    
+    /// <remarks/>
+    public delegate void VincularLicencaClienteCompletedEventHandler(object sender, VincularLicencaClienteCompletedEventArgs e);
+    
+    /// <remarks/>
+    public partial class VincularLicencaClienteCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        
+        private object[] results;
+        
+        internal VincularLicencaClienteCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) : 
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+        
+        /// <remarks/>
+        public MensagemRetorno Result {
+            get {
+                this.RaiseExceptionIfNecessary();
+                return ((MensagemRetorno)(this.results[0]));
+            }
+        }
+    }    
+    /// <remarks/>
+    public delegate void AtualizarLicencaClienteCompletedEventHandler(object sender, AtualizarLicencaClienteCompletedEventArgs e);
+    
+    /// <remarks/>
+    public partial class AtualizarLicencaClienteCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        
+        private object[] results;
+        
+        internal AtualizarLicencaClienteCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) : 
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+        
+        /// <remarks/>
+        public MensagemRetorno Result {
+            get {
+                this.RaiseExceptionIfNecessary();
+                return ((MensagemRetorno)(this.results[0]));
+            }
+        }
+    }    
+    /// <remarks/>
+    public delegate void AtivarLicencaClienteCompletedEventHandler(object sender, AtivarLicencaClienteCompletedEventArgs e);
+    
+    /// <remarks/>
+    public partial class AtivarLicencaClienteCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        
+        private object[] results;
+        
+        internal AtivarLicencaClienteCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) : 
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+        
+        /// <remarks/>
+        public MensagemRetorno Result {
+            get {
+                this.RaiseExceptionIfNecessary();
+                return ((MensagemRetorno)(this.results[0]));
+            }
+        }
+    }    
+    /// <remarks/>
+    public delegate void DesativarLicencaClienteCompletedEventHandler(object sender, DesativarLicencaClienteCompletedEventArgs e);
+    
+    /// <remarks/>
+    public partial class DesativarLicencaClienteCompletedEventArgs : System.ComponentModel.AsyncCompletedEventArgs {
+        
+        private object[] results;
+        
+        internal DesativarLicencaClienteCompletedEventArgs(object[] results, System.Exception exception, bool cancelled, object userState) : 
+                base(exception, cancelled, userState) {
+            this.results = results;
+        }
+        
+        /// <remarks/>
+        public MensagemRetorno Result {
+            get {
+                this.RaiseExceptionIfNecessary();
+                return ((MensagemRetorno)(this.results[0]));
+            }
+        }
+    }
 }
