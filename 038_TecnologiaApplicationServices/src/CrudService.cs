@@ -193,6 +193,16 @@ namespace Tecnologia.Application.Services
             }
         }
 
+        public virtual async Task AtivarInativar(long id)
+        {
+            var entity = await _repository.GetByIdAsync(id);
+            var ativo = typeof(TEntity).GetProperty("Ativo", typeof(bool))
+                ?? throw new System.NotSupportedException($"{typeof(TEntity).Name} não possui a propriedade Ativo.");
+
+            ativo.SetValue(entity, !(bool)ativo.GetValue(entity));
+            await UpdateAndSaveAsync(entity);
+        }
+
         public virtual void Delete(long id)
         {
             BeforeDeleteBehavior(id);

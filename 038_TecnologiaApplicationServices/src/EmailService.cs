@@ -226,7 +226,7 @@ namespace Tecnologia.Application.Services
             {
                 if (e is EmailNotSentException)
                 {
-                    await TratarExcecaoEnvioEmail(envioEmailModel);
+                    return await TratarExcecaoEnvioEmail(envioEmailModel);
                 }
                 else
                 {
@@ -291,15 +291,15 @@ namespace Tecnologia.Application.Services
         protected static bool InformacoesSmtpValido(EmailSmtpClientModel smtp) =>
             !string.IsNullOrEmpty(smtp.Host) && smtp.Porta != 0 && smtp.UsuarioEmail != null && smtp.SenhaEmail != null;
 
-        private async Task TratarExcecaoEnvioEmail(EnvioEmailModel envioEmailModel)
+        private async Task<bool> TratarExcecaoEnvioEmail(EnvioEmailModel envioEmailModel)
         {
             if (envioEmailModel.TentativasDeEnvio < MaximoDeTentativasEnvio)
             {
                 envioEmailModel.TentativasDeEnvio++;
-                await EnviarEmailAsync(envioEmailModel);
+                return await EnviarEmailAsync(envioEmailModel);
             }
 
-            await Task.CompletedTask;
+            return false;
         }
     }
 }

@@ -1,0 +1,7 @@
+namespace Tecnologia.Application.Interfaces
+{
+    public interface IMathParserService
+    {
+        double Resolve(string expression);
+    }
+}
