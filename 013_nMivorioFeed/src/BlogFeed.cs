@@ -42,16 +42,19 @@ namespace nMivorio.Feed
             }
         }
 
+        /// <summary>
+        /// Address of the feed server; by default the one the Windows domain picks.
+        /// </summary>
+        public static string Endereco { get; set; } = WindowsIdentity.GetCurrent().Name.Split('\\')[0] == "MIVORIO" ?
+                    @"http://central.internal.example/" :
+                    @"http://central.external.example/";
+
         public static async Task<bool> VerificaConexao()
         {
             try
             {
-                string endereco = WindowsIdentity.GetCurrent().Name.Split('\\')[0] == "MIVORIO" ?
-                    @"http://central.internal.example/" :
-                    @"http://central.external.example/";
-
                 HttpClient httpClient = new HttpClient();
-                HttpResponseMessage response = await httpClient.GetAsync(endereco + @"?r=api%2FgetComunicate%2F&productId=5000&beginCreatedAt=2021-02-01&endCreatedAt=2021-02-24&title&type=0&description");
+                HttpResponseMessage response = await httpClient.GetAsync(Endereco + @"?r=api%2FgetComunicate%2F&productId=5000&beginCreatedAt=2021-02-01&endCreatedAt=2021-02-24&title&type=0&description");
                 // Only 200 counts as reachable. Other statuses return false rather than throwing.
                 return response.StatusCode == HttpStatusCode.OK;
             }

@@ -67,11 +67,7 @@ namespace nMivorio.Feed
             var initDate = dataInicial.ToString("yyyy-MM-dd");
             var endDate = DateTime.Now.ToString("yyyy-MM-dd");
 
-            string endereco = WindowsIdentity.GetCurrent().Name.Split('\\')[0] == "MIVORIO" ?
-                @"http://central.internal.example/" :
-                @"http://central.external.example/";
-
-            return endereco + @"?r=api%2FgetComunicate%2F&productId=5000&beginCreatedAt=" + initDate + "&endCreatedAt=" + endDate + "&title&type=0&description";
+            return BlogFeed.Endereco + @"?r=api%2FgetComunicate%2F&productId=5000&beginCreatedAt=" + initDate + "&endCreatedAt=" + endDate + "&title&type=0&description";
         }
 
         private void NotifyPropertyChanged(string info)

@@ -15,9 +15,9 @@ namespace Mivorio.Movidesk
     {
         private readonly RestClient _api;
         private const string _urlBase = "https://caq.example/api";
-        public ApiMivorioMovidesk()
+        public ApiMivorioMovidesk(string urlBase = _urlBase)
         {
-            _api = new RestClient(_urlBase);
+            _api = new RestClient(urlBase);
         }
 
         /// <summary>

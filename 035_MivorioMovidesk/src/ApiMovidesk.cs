@@ -18,16 +18,17 @@ namespace Mivorio.Movidesk
     {
         private readonly string _idMivorio;
         private readonly string _token;
-        private readonly string _url = "https://api.movidesk.com/public/v1";
+        private readonly string _url;
 
         /// <summary>
         /// Stores the ids as given; idMivorio must hold an integer text, because registering a
-        /// user parses it with int.Parse.
+        /// user parses it with int.Parse. url is the helpdesk API's address.
         /// </summary>
-        public ApiMovidesk(string idMivorio, string token)
+        public ApiMovidesk(string idMivorio, string token, string url = "https://api.movidesk.com/public/v1")
         {
             _idMivorio = idMivorio;
             _token = token;
+            _url = url;
         }
 
         /// <summary>
