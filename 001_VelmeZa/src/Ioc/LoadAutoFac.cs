@@ -56,10 +56,10 @@ namespace VelmeZa.Ioc
                 .As<ITokenAuthenticationService>()
                 .InstancePerLifetimeScope();
 
-            builder.Register(x => new ConsultaNfeRegistroXmlService(x.Resolve<IApiRest>(),
+            builder.Register(x => new ConsultaRegistroXmlService(x.Resolve<IApiRest>(),
                                                                     x.Resolve<INotificationHandle>(),
                                                                     x.Resolve<ITokenAuthenticationService>()))
-                .As<IConsultaNfeRegistroXmlService>()
+                .As<IConsultaRegistroXmlService>()
                 .InstancePerLifetimeScope();
 
             builder.Register(x => new InserirAnexoDocumentoService(x.Resolve<IApiRest>(),

@@ -74,12 +74,12 @@ namespace IntegradorPluggTo.Ioc
         /// </summary>
         public string ValidationHomologationApi1(bool homologation)
         {
-            return homologation ? "https://api.plugg.to/" : "https://api.plugg.to/";
+            return _dataAccess.UrlApi1 ?? (homologation ? "https://api.plugg.to/" : "https://api.plugg.to/");
         }
 
         public string ValidationHomologationApi2(bool homologation)
         {
-            return homologation ? "https://api2.plugg.to/" : "https://api2.plugg.to/";
+            return _dataAccess.UrlApi2 ?? (homologation ? "https://api2.plugg.to/" : "https://api2.plugg.to/");
         }
     }
 }

@@ -5,26 +5,6 @@ using System.Reflection;
 using System.ComponentModel;
 namespace IntegradorPluggTo.ValueObjects
 {
-    /// <summary>
-    /// Holds one name, value and parameter kind for an outgoing RestSharp request; all three are
-    /// set only in the constructor.
-    /// </summary>
-    public class RestSharpMultipleParameter
-    {
-        public string Key { get; private set; }
-        public string Value { get; private set; }
-        public RestSharp.ParameterType ParameterType { get; private set; }
-
-        /// <summary>
-        /// The parameter kind defaults to RequestBody when the caller omits it.
-        /// </summary>
-        public RestSharpMultipleParameter(string name, string value, RestSharp.ParameterType parameterType = RestSharp.ParameterType.RequestBody)
-        {
-            this.Key = name;
-            this.Value = value;
-            this.ParameterType = parameterType;
-        }
-    }
     internal class StatusOrderTypeConverter : JsonConverter
     {
         public override bool CanConvert(Type objectType)

@@ -5,7 +5,7 @@ using System.Collections.Generic;
 namespace VelmeZa.Entities.Q_Drive
 {
     ///<summary>Classe responsável por mapear o retorno da API de consulta de nota fiscal.</summary>
-    public sealed class ConsultaNfeRegistroXmlResponse
+    public sealed class ConsultaRegistroXmlResponse
     {
         /// <summary>
         /// Nullable, so a missing "sucesso" field can be told apart from false.

@@ -8,6 +8,7 @@ using System.Net;
 using VelmeZa.Utils;
 using HttpStatusCode = System.Net.HttpStatusCode;
 using System;
+using System.Text.RegularExpressions;
 
 namespace VelmeZa.Entities.Request
 {
@@ -109,7 +110,9 @@ namespace VelmeZa.Entities.Request
 
             if (parameters.ParameterType == ParameterType.GetOrPost)
             {
-                var existing = _restRequestSettings.Resource;
+                // An existing pair with the same key is removed first, so "r?a=1&b=2" set to a=3
+                // gives "r?b=2&a=3" (each page of a paged query sends one "Pagina").
+                var existing = Regex.Replace(_restRequestSettings.Resource, $@"(?<=[?&]){Regex.Escape(Uri.EscapeDataString(parameters.Key))}=[^&]*&?", "").TrimEnd('&', '?');
                 var appended = Uri.EscapeDataString(parameters.Key) + "=" + Uri.EscapeDataString(parameters.Value?.ToString() ?? "");
                 _restRequestSettings.Resource = existing + (existing.Contains("?") ? "&" : "?") + appended;
             }

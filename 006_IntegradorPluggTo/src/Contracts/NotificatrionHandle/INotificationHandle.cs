@@ -1,4 +1,5 @@
 using IntegradorPluggTo.Entities.NotificationHandle;
+using VelmeZa.Entities.NotificationHandle;
 using System.Collections.Generic;
 
 namespace IntegradorPluggTo.Contracts.NotificatrionHandle

@@ -1,4 +1,4 @@
-using IntegradorPluggTo.Entities.Request;
+using VelmeZa.Entities.Request;
 using RestSharp;
 
 namespace IntegradorPluggTo.Contracts.Request

@@ -3,6 +3,7 @@ using System.Diagnostics;
 using System.Linq;
 using IntegradorPluggTo.Contracts.NotificatrionHandle;
 using IntegradorPluggTo.Utils;
+using VelmeZa.Entities.NotificationHandle;
 
 namespace IntegradorPluggTo.Entities.NotificationHandle
 {

@@ -1,11 +1,11 @@
 using IntegradorPluggTo.Contracts.Access;
 using IntegradorPluggTo.Contracts.NotificatrionHandle;
 using IntegradorPluggTo.Contracts.Request;
-using IntegradorPluggTo.Entities.Request;
+using VelmeZa.Entities.Request;
 using IntegradorPluggTo.Entities.Token;
 using IntegradorPluggTo.Exceptions;
 using IntegradorPluggTo.Utils;
-using IntegradorPluggTo.ValueObjets;
+using VelmeZa.ValueObjets;
 using Newtonsoft.Json;
 using RestSharp;
 using System.Collections.Generic;

@@ -3,7 +3,7 @@ using IntegradorPluggTo.Contracts.NotificatrionHandle;
 using IntegradorPluggTo.Contracts.Order;
 using IntegradorPluggTo.Contracts.Request;
 using IntegradorPluggTo.Entities.Order;
-using IntegradorPluggTo.Entities.Request;
+using VelmeZa.Entities.Request;
 using IntegradorPluggTo.Enums;
 using IntegradorPluggTo.Exceptions;
 using IntegradorPluggTo.Utils;

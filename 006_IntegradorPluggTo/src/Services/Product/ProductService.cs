@@ -3,7 +3,7 @@ using IntegradorPluggTo.Contracts.NotificatrionHandle;
 using IntegradorPluggTo.Contracts.Product;
 using IntegradorPluggTo.Contracts.Request;
 using IntegradorPluggTo.Entities.Product;
-using IntegradorPluggTo.Entities.Request;
+using VelmeZa.Entities.Request;
 using IntegradorPluggTo.Exceptions;
 using IntegradorPluggTo.Utils;
 using Newtonsoft.Json;

@@ -1,5 +1,5 @@
 using IntegradorPluggTo.Contracts.Request;
-using IntegradorPluggTo.Entities.Request;
+using VelmeZa.Entities.Request;
 using IntegradorPluggTo.Exceptions;
 using RestSharp;
 using System.Collections.Generic;

@@ -53,6 +53,6 @@ namespace VelmeZa.Services.Request
         /// <summary>
         /// Strips the version segment, so "base/api/v1" becomes "base".
         /// </summary>
-        public string RetornarUrlIntegracao() => _api.BaseUrl.Replace("/api/v1", "");
+        public string RetornarUrlIntegracao() => _api.BaseUrl.ToString().Replace("/api/v1", "");
     }
 }

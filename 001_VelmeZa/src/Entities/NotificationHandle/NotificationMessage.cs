@@ -1,4 +1,4 @@
-namespace IntegradorPluggTo.Entities.NotificationHandle
+namespace VelmeZa.Entities.NotificationHandle
 {
     /// <summary>
     /// Key and Value are set only once, in the constructor.
