@@ -14,13 +14,18 @@ namespace GeradorCIOTShared
         private string _tokenAtual;
         private DateTime _tokenExpiracao;
 
+        /// <summary>
+        /// Base address of the CIOT API; a run may point it at another host.
+        /// </summary>
+        public static string UrlBaseApi { get; set; } = "https://ciot-api.example/api-ciot-prd/GeradorCIOT";
+
         public GeradorCIOTService_v3()
         {
             var handler = new HttpClientHandler();
             
             _httpClient = new HttpClient(handler);
 
-            _apiBaseUrl = "https://ciot-api.example/api-ciot-prd/GeradorCIOT";
+            _apiBaseUrl = UrlBaseApi;
             _apiKey = ObterApiKey();
             
             _httpClient.Timeout = TimeSpan.FromSeconds(30);

@@ -18,8 +18,13 @@ namespace Mivorio.CatalogoProdutoEan.Api
             this._api = new RestClient(AmbienteIntegracao());
         }
 
+        /// <summary>
+        /// Base address of the catalogue API; a run may point it at another host.
+        /// </summary>
+        public static string UrlBase { get; set; } = "https://localhost:44370/";
+
         private static string AmbienteIntegracao() =>
-                        "https://localhost:44370/";
+                        UrlBase;
         
         private string ExecutarRequisicao(RestRequest requisicao)
         {

@@ -155,7 +155,7 @@ namespace Mivorio.Empresarial.ComunicaoRestSharp.Implementacoes
         /// <param name="body">Corpo da requisição</param>
         /// <param name="campoUrlResposta">Nome do campo que contém a URL na resposta</param>
         /// <returns>Tupla com resposta e URL extraída</returns>
-        public async Task<(IRestResponse response, string urlExtraida)> PostComUrlDinamicaAsync(string resource, object body, string campoUrlResposta, CancellationToken cancellationToken = default)
+        public async Task<(IRestResponse resposta, string novaUrlBase)> PostComUrlDinamicaAsync(string resource, object body, string campoUrlResposta, CancellationToken cancellationToken = default)
         {
             // Reuses the untyped POST so the raw content stays available for both URL extraction
             // and return.
@@ -178,7 +178,7 @@ namespace Mivorio.Empresarial.ComunicaoRestSharp.Implementacoes
         /// <param name="body">Corpo da requisição</param>
         /// <param name="campoUrlResposta">Nome do campo que contém a URL na resposta</param>
         /// <returns>Tupla com resposta desserializada e URL extraída</returns>
-        public async Task<(T response, string urlExtraida)> PostComUrlDinamicaAsync<T>(string resource, object body, string campoUrlResposta, CancellationToken cancellationToken = default)
+        public async Task<(T resultado, string novaUrlBase)> PostComUrlDinamicaAsync<T>(string resource, object body, string campoUrlResposta, CancellationToken cancellationToken = default)
         {
             var respostaRaw = await PostAsync(resource, null, body, cancellationToken);
             // Deserialized locally instead of via PostAsync<T> so one request serves both the
@@ -217,7 +217,7 @@ namespace Mivorio.Empresarial.ComunicaoRestSharp.Implementacoes
             var requisicao = new RestRequest(resource, Method.PUT);
             
             if (body != null)
-                requisicao.AddBody(body);
+                requisicao.AddJsonBody(body);
 
             return await _apiRest.ExecutarRequisicaoAsync<T>(requisicao, cancellationToken);
         }
