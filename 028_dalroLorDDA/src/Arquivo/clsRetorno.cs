@@ -8,7 +8,6 @@ using dalroLor_DDA.ServicosBancarios.Segmento_A;
 using dalroLor_DDA.ServicosBancarios.Segmento_B;
 using dalroLor_DDA.ServicosBancarios.Segmento_J;
 using dalroLor_DDA.ServicosBancarios.Segmento_Safra;
-using dalroLor_DDA.Utils;
 using Mivorio.ArquivosBancarios.Bancos.Banrisul.Entidade;
 using Mivorio.Empresarial.Negocios.Exportacoes.Retorno;
 using System;

@@ -1,4 +1,5 @@
 using System;
+using System.Linq;
 using System.Text;
 using System.Text.RegularExpressions;
 
@@ -308,6 +309,11 @@ namespace dalroLor_DDA.Utilidades
             if (string.IsNullOrEmpty(texto))
                 return string.Empty;
 
+            // Windows' best-fit mapping of iso-8859-8 turns accented letters into plain ones; Mono
+            // has no best fit and writes "?", so the marks are taken off before encoding.
+            texto = new string(texto.Normalize(NormalizationForm.FormD)
+                .Where(c => System.Globalization.CharUnicodeInfo.GetUnicodeCategory(c) != System.Globalization.UnicodeCategory.NonSpacingMark)
+                .ToArray());
             byte[] bytes = System.Text.Encoding.GetEncoding("iso-8859-8").GetBytes(texto);
 
             return System.Text.Encoding.UTF8.GetString(bytes).ToUpper();

@@ -354,9 +354,10 @@ namespace dalroLor_DDA.Arquivo.Banco
             clsServico servico = new clsServico();
             string _segmentoA = "";
             string _registroA = "";
-            // The in-batch sequence restarts for each batch, so the first detail of every batch is
-            // numbered 1.
+            // The in-batch sequence and amount restart for each batch, so the first detail of every
+            // batch is numbered 1.
             NrRegistro = 0;
+            VlTotalPagamentos = 0;
 
             try
             {
@@ -405,8 +406,7 @@ namespace dalroLor_DDA.Arquivo.Banco
                     _registroA = _registroA + util.Preencher(_transacao.Transacao.Aviso, 1, false, false);
                     _registroA = _registroA + util.Preencher(_transacao.Transacao.Ocorrencia, 10, false, true);
 
-                    // ValorPagamento is added to the running total, which feeds the batch trailer.
-                    // The total is not cleared by any method shown here.
+                    // ValorPagamento is added to the batch total, which feeds the batch trailer.
                     VlTotalPagamentos = VlTotalPagamentos + _transacao.Transacao.Credito.ValorPagamento;
 
                     _segmentoA = _segmentoA + _registroA + Environment.NewLine;
@@ -548,6 +548,7 @@ namespace dalroLor_DDA.Arquivo.Banco
             string _segmentoJ = "";
             string _registroJ = "";
             NrRegistro = 0;
+            VlTotalPagamentos = 0;
             try
             {
                 foreach (clsListaJ _transacao in lstSegmento)
@@ -763,7 +764,7 @@ namespace dalroLor_DDA.Arquivo.Banco
 
             // Worked example: one batch of 3 A records and 2 B records gives NrRegistro 5, written
             // as "000007".
-            totalLote.QtdRegistros = NrTotalRegistros + 2; //Somo + 2 devido os registros headerLote e trailerLote;
+            totalLote.QtdRegistros = NrRegistro + 2; //Somo + 2 devido os registros headerLote e trailerLote;
             totalLote.ValorTotal = VlTotalPagamentos;
 
             try

@@ -8,7 +8,6 @@ using dalroLor_DDA.DDA.ServicosBancarios.Segmento_O;
 using dalroLor_DDA.DDA.ServicosBancarios.Segmento_Z;
 using dalroLor_DDA.Entidade;
 using dalroLor_DDA.Layout.ControleServico;
-using dalroLor_DDA.Layout.Endereco;
 using dalroLor_DDA.Layout.HeaderArquivo;
 using dalroLor_DDA.Layout.HeaderLote;
 using dalroLor_DDA.ServicosBancarios.Segmento_A;
