@@ -15,12 +15,16 @@ namespace IntegradorTerceiroDocFiscal.ApiServices
         private readonly RestClient _client;
         private readonly string _apiKey;
 
+        /// <summary>
+        /// Base address of the service; a run may point it at another host.
+        /// </summary>
+        public static string UrlBase { get; set; } = "https://api.plugnotas.com.br/";
+
         public RestService(AmbienteEnum ambiente, string apiKey)
         {
             _apiKey = apiKey;
-            // The base address is fixed here, and every route passed to the verbs is relative to
-            // it.
-            _client = new RestClient("https://api.plugnotas.com.br/");
+            // Every route passed to the verbs is relative to the base address.
+            _client = new RestClient(UrlBase);
         }
 
         public RetornoDTo Post(string rota, object obj, string tipoConteudo = "application/json", byte[] arquivo = null)
@@ -48,14 +52,14 @@ namespace IntegradorTerceiroDocFiscal.ApiServices
         /// With retornarBytes true, a 200 answer carries RawBytes in Dados for binary content.
         /// Other statuses ignore the flag.
         /// </summary>
-        public RetornoDTo Get(string rota, object obj, string tipoConteudo = "application/json", byte[] arquivo = null, bool retornarBytes = false)
+        public RetornoDTo Get(string rota, object obj = null, string tipoConteudo = "application/json", byte[] arquivo = null, bool retornarBytes = false)
         {
             var request = ConfigurarRequisicao(Method.GET, rota, obj, tipoConteudo, arquivo);
             var response = _client.Execute(request);
             return TratarRetornoApi(response, retornarBytes);
         }
 
-        public RetornoDTo Delete(string rota, object obj, string tipoConteudo = "application/json", byte[] arquivo = null)
+        public RetornoDTo Delete(string rota, object obj = null, string tipoConteudo = "application/json", byte[] arquivo = null)
         {
             var request = ConfigurarRequisicao(Method.DELETE, rota, obj, tipoConteudo, arquivo);
             var response = _client.Execute(request);
