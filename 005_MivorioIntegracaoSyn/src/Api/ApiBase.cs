@@ -15,9 +15,10 @@ namespace Mivorio.IntegracaoSyn.Api
         public ILeitorArquivo LeitorArquivo { get; set; } = new LeitorArquivoTexto();
         private readonly RestClient _api;
         /// <summary>
-        /// Folder used for the local copies of submissions.
+        /// Folder used for the local copies of submissions; a run may point it elsewhere.
         /// </summary>
-        private readonly string _localArquivo = @"C:\nMivorioEmp\Syn";
+        public static string LocalArquivo { get; set; } = @"C:\nMivorioEmp\Syn";
+        private readonly string _localArquivo = LocalArquivo;
         private string _caminhoArquivo = "";
         public ApiBase(string urlBase)
         {
@@ -83,9 +84,8 @@ namespace Mivorio.IntegracaoSyn.Api
         {
             using (var gravador = LeitorArquivo.CriarArquivo(_caminhoArquivo))
             {
-                // Drops the last two characters before writing, so the input needs at least two
-                // characters.
-                gravador.GravarLinha(retorno.Remove(retorno.Length - 2));
+                // Drops the final line break before writing, since GravarLinha adds one.
+                gravador.GravarLinha(retorno.Remove(retorno.Length - Environment.NewLine.Length));
             }
         }
 
@@ -99,10 +99,12 @@ namespace Mivorio.IntegracaoSyn.Api
 
                 VerificarExistenciaArquivo();
 
-                // Turns escaped line breaks into real ones, removes backslashes and strips the
-                // opening quote of the serialized JSON string.
+                // Turns escaped line breaks (\r\n, or \n where that is the platform's) into real
+                // ones, removes backslashes and strips the opening quote of the serialized JSON
+                // string.
                 var linhaArquivo = retorno
                     .Replace(@"\r\n", Environment.NewLine)
+                    .Replace(@"\n", Environment.NewLine)
                     .Replace(@"\", "")
                     .Remove(0, 1);
 

@@ -9,9 +9,12 @@ namespace Mivorio.IntegracaoSyn.Api
     /// </summary>
     public class ApiSyn : ApiBase, IApiSyn
     {
-        private const string _urlBase = "https://syn.example/api/v2";
+        /// <summary>
+        /// Base address of the service; a run may point it at another host.
+        /// </summary>
+        public static string UrlBase { get; set; } = "https://syn.example/api/v2";
 
-        public ApiSyn() : base(_urlBase)
+        public ApiSyn() : base(UrlBase)
         {
         }
 
