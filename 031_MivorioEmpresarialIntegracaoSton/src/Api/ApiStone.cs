@@ -11,7 +11,10 @@ namespace Mivorio.Empresarial.IntegracaoStone.Api
     {
         private const string _urlBase = "https://api.pagar.me";
 
-        public ApiStone() : base(_urlBase) { }
+        /// <summary>
+        /// urlBase is the payment API's address.
+        /// </summary>
+        public ApiStone(string urlBase = _urlBase) : base(urlBase) { }
 
         public RetornoPedido EnviarPedido(object dados, string token)
         {

@@ -6,6 +6,8 @@ using Mivorio.Empresarial.TalsaRo.Api;
 using Newtonsoft.Json;
 using Mivorio.Empresarial.TalsaRo.Entidades.Municipio.Florianopolis;
 using RestSharp.Deserializers;
+using RestSharp.Serialization.Json;
+using Mivorio.Empresarial.TalsaRo.Properties;
 using System.Net;
 using System.Security.Cryptography;
 
@@ -61,11 +63,11 @@ namespace Mivorio.Empresarial.TalsaRo.Classe
         {
             if (ambiente == 1)
             {
-                return "https://nfps-e.pmf.sc.gov.br/api/v1";
+                return Settings.Default.UrlNfseFlorianopolisProducao;
             }
             else
             {
-                return "https://nfps-e-hml.pmf.sc.gov.br/api/v1";
+                return Settings.Default.UrlNfseFlorianopolisHomologacao;
             }
         }
 
