@@ -14,10 +14,15 @@ namespace Mivorio.Empresarial.IntegracaoDUIMP.Servicos.Base
         protected readonly RestClient _api;
         protected readonly Tokens _tokensAcesso;
 
+        /// <summary>
+        /// Base address of the portal; a run may point it at another host.
+        /// </summary>
+        public static string UrlBase { get; set; } = DuimpInfos._urlBase;
+
         //Certificado Digital
         public ServicoBase(X509Certificate2 certificado)
         {
-            _urlBase = DuimpInfos._urlBase;
+            _urlBase = UrlBase;
             _api = new RestClient(_urlBase);
             // Authentication runs inside the constructor. Overrides in derived classes must not
             // rely on their own fields being set yet.
@@ -27,7 +32,7 @@ namespace Mivorio.Empresarial.IntegracaoDUIMP.Servicos.Base
         //Client-Id/Client-Secret
         public ServicoBase(string clientId, string clientSecret)
         {
-            _urlBase = DuimpInfos._urlBase;
+            _urlBase = UrlBase;
             _api = new RestClient(_urlBase);
             _tokensAcesso = this.Autenticar(clientId, clientSecret);
         }
