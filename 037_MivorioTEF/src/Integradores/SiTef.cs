@@ -4,7 +4,6 @@ using Mivorio.TEF.Entidades.Base;
 using Mivorio.TEF.Entidades.Eventos;
 using Mivorio.TEF.Entidades.Excecoes;
 using Mivorio.TEF.Integradores.Entidades.Enumeradores;
-using Mivorio.TEF.Integradores.IntegracaoDTef.Entidades.Enumeradores;
 using Mivorio.TEF.Integradores.IntegracaoSiTef;
 using Mivorio.TEF.Integradores.IntegracaoSiTef.Bibliotecas;
 
@@ -22,7 +21,8 @@ namespace Mivorio.TEF.Integradores
         private SiTefTrasacao _siTefTrasacao;
         private SiTefTrasacaoPix _siTefTrasacaoPix;
         /// <summary>
-        /// Settable so a different IComandosSitef can replace the default native command wrapper.
+        /// Settable so a different IComandosSitef can replace the default native command wrapper;
+        /// every processing object below is built with it.
         /// </summary>
         public IComandosSitef ComandosSitef { get; set; } = new ComandosSitef();
 
@@ -90,7 +90,7 @@ namespace Mivorio.TEF.Integradores
 
         public InformacoesTransacao CancelarTransacao(DadosTransacao dados)
         {
-            var processCancelamento = new SiTefCancelamento(dados);
+            var processCancelamento = new SiTefCancelamento(dados, ComandosSitef);
             processCancelamento.EventoAtualizarTexto += AtualizarTexto;
             return processCancelamento.Executar();
         }
@@ -98,7 +98,7 @@ namespace Mivorio.TEF.Integradores
         public InformacoesTransacao EfetuarTransacao(DadosTransacao dados)
         {
             // Kept in a field so CancelarOperacao can interrupt the sale in progress.
-            _siTefTrasacao = new SiTefTrasacao(dados);
+            _siTefTrasacao = new SiTefTrasacao(dados, ComandosSitef);
             _siTefTrasacao.EventoAtualizarTexto += AtualizarTexto;
             _siTefTrasacao.EventoVerificarBandeira += VerificarBandeira;
             
@@ -107,7 +107,7 @@ namespace Mivorio.TEF.Integradores
 
         public InformacoesTransacao EfetuarPix(DadosTransacao dados, bool qrCodeCancelamento = false)
         {
-            _siTefTrasacaoPix = new SiTefTrasacaoPix(dados);
+            _siTefTrasacaoPix = new SiTefTrasacaoPix(dados, ComandosSitef);
             _siTefTrasacaoPix.EventoAtualizarTexto += AtualizarTexto;
             _siTefTrasacaoPix.EventoVerificarBandeira += VerificarBandeira;
             return _siTefTrasacaoPix.Executar();
@@ -119,7 +119,7 @@ namespace Mivorio.TEF.Integradores
         /// </summary>
         public void BuscarOpcoesTefAdministrativo()
         {
-            var processamento = new SiTefTransacaoAdministrativo(new DadosTransacao());
+            var processamento = new SiTefTransacaoAdministrativo(new DadosTransacao(), ComandosSitef);
             processamento.EventoSelecionarOpcao += SelecionarOpcao;
             processamento.BuscarOpcoesTef();
         }
@@ -130,7 +130,7 @@ namespace Mivorio.TEF.Integradores
             // its state.
             if (_siTefTransacaoAdministrativo == null)
             {
-                _siTefTransacaoAdministrativo = new SiTefTransacaoAdministrativo(new DadosTransacao());
+                _siTefTransacaoAdministrativo = new SiTefTransacaoAdministrativo(new DadosTransacao(), ComandosSitef);
                 _siTefTransacaoAdministrativo.EventoSelecionarOpcao += SelecionarOpcao;
                 _siTefTransacaoAdministrativo.EventoEntradaValores += EntraValores;
                 _siTefTransacaoAdministrativo.EventoAtualizarTexto += AtualizarTexto;

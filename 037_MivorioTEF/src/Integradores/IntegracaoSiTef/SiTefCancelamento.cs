@@ -1,6 +1,7 @@
 using System.Text;
 using Mivorio.TEF.Entidades.Base;
 using Mivorio.TEF.Integradores.Entidades.Enumeradores;
+using Mivorio.TEF.Integradores.IntegracaoSiTef.Bibliotecas;
 
 namespace Mivorio.TEF.Integradores.IntegracaoSiTef
 {
@@ -15,6 +16,11 @@ namespace Mivorio.TEF.Integradores.IntegracaoSiTef
             : base(dados)
         {
 
+        }
+
+        public SiTefCancelamento(DadosTransacao dados, IComandosSitef comandosSitef)
+            : base(dados, comandosSitef)
+        {
         }
 
         /// <summary>

@@ -148,10 +148,10 @@ namespace Mivorio.TEF.Integradores.IntegracaoSiTef
             descricaoRetorno.Clear();
             if (tipoCampo == 146)
             {
-                // Parsing and N2 formatting both use the current culture, and any '.' in the
+                // Parsing and F2 formatting both use the current culture, and any '.' in the
                 // result becomes ','. Under en-US, "12.5" becomes "12,50". Input that is not
                 // numeric throws.
-                descricaoRetorno.Append(System.Math.Round(System.Convert.ToDecimal(dadosDigitados.ToString()), 2).ToString("N2").Replace(".", ","));
+                descricaoRetorno.Append(System.Math.Round(System.Convert.ToDecimal(dadosDigitados.ToString()), 2).ToString("F2").Replace(".", ","));
                 return;
             }
 
@@ -186,6 +186,27 @@ namespace Mivorio.TEF.Integradores.IntegracaoSiTef
             Font printFont = new Font("Courier New", 12);
 
             e.Graphics.DrawString("Microsoft Print to PDF", printFont, Brushes.Black, 0, 0);
+        }
+
+        /// <summary>
+        /// Opens the administrative menu; the choices then go through InformarOpcaoTefAdminstrativo.
+        /// </summary>
+        public override InformacoesTransacao Executar()
+        {
+            BuscarOpcoesTef();
+            return new InformacoesTransacao();
+        }
+
+        /// <summary>
+        /// Handles one library step as the administrative dialogue does; the step never rejects.
+        /// </summary>
+        protected override bool LerRetornoProcessamentoTransacao(int proximoComando, int tipoCampo, ref InformacoesTransacao informacoes, ref StringBuilder descricaoRetorno, ref bool selecionouForma)
+        {
+            string titulo = "";
+            bool aguardar = false;
+            bool encerrar = false;
+            ProcessarRetorno(proximoComando, tipoCampo, ref descricaoRetorno, ref titulo, ref aguardar, ref encerrar);
+            return true;
         }
 
         /// <summary>

@@ -84,8 +84,8 @@ namespace Mivorio.TEF.Integradores.IntegracaoSiTef
         protected string TratarValorTransacao(decimal valor)
         {
             // Rounding uses the default to-even midpoint rule, so 12.345 becomes 12.34, which is
-            // sent as "12,34".
-            return Math.Round(valor, 2).ToString("N2").Replace(".", ",");
+            // sent as "12,34"; no group separator, so 1234.5 is sent as "1234,50".
+            return Math.Round(valor, 2).ToString("F2").Replace(".", ",");
         }
 
         protected string TratarHoraTransacao(DateTime data)

@@ -1,0 +1,10 @@
+namespace Mivorio.TEF.Integradores.IntegracaoDTef.Logs.Enumeradores
+{
+    /// <summary>
+    /// One-digit card capture type of the D-TEF return record. The record is read with Enum.Parse, which
+    /// takes the digit as the value; no member is named by the code.
+    /// </summary>
+    public enum ETipoColetaCartao
+    {
+    }
+}
