@@ -18,11 +18,14 @@ namespace Mivorio.Empresarial.IntegracaoNfse
     {
         private readonly RestClient _api;
 
-        private string _urlBase = "https://nfse.servico.example/api/v1";
+        /// <summary>
+        /// Base address used by the parameterless constructor; a run may point it at another host.
+        /// </summary>
+        public static string UrlBase { get; set; } = "https://nfse.servico.example/api/v1";
 
         public ApiNfse()
         {
-            _api = new RestClient(_urlBase);
+            _api = new RestClient(UrlBase);
         }
         public ApiNfse(string url)
         {
