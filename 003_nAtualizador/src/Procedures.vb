@@ -438,6 +438,13 @@ Module Procedures
         End Try
     End Function
 
+    ''' <summary>
+    ''' Name of the file at the end of an address, e.g. "http://host/pasta/nMivorio.exe" gives "nMivorio.exe".
+    ''' </summary>
+    Public Function Get_File_Name(ByVal Endereco As String) As String
+        Return Endereco.Substring(Endereco.LastIndexOfAny(New Char() {"/"c, "\"c}) + 1)
+    End Function
+
 #End Region 'Public Function & Sub
 
 End Module

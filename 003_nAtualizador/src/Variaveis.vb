@@ -35,4 +35,8 @@ Module Variaveis
     Public Imp_Destino As Byte
     Public X_UsuarioADM As Byte
 
+    ' Package of the updater itself (self-update: downloaded, unzipped into Dir_nMivorio) and the copy kept of the one it replaces.
+    Public Const filename_atualizador_config As String = "nAtualizador.zip"
+    Public Const filename_atualizador_config_bak As String = "nAtualizador.zip.bak"
+
 End Module

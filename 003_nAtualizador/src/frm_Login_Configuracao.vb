@@ -44,7 +44,7 @@ Public Class frm_Login_Configuracao
                     xmlConfiguracao.ChildNodes.Item(1).InnerText = TirarAcento(Me.txt_DirMivorio.Text)
                     xmlConfiguracao.ChildNodes.Item(2).InnerText = TirarAcento(Me.txt_DirBackup_Mivorio.Text)
                     xmlConfiguracao.ChildNodes.Item(3).InnerText = "True"
-                    xmlConfiguracao.ChildNodes.Item(3).InnerText = "False"
+                    xmlConfiguracao.ChildNodes.Item(4).InnerText = "False"
                     xmlDoc.Save(path)
                 End If
                 Call Me.Dispose()

@@ -41,7 +41,7 @@ Partial Public Class frm_Principal
                         lbl_Informacao.Text = "Aplicando alterações da versão " & Versao
                         Application.DoEvents()
 
-                        Carrega_Vetor_Alteracoes(Versao, False, False)
+                        Carrega_Vetor_Alteracoes_Patch(Versao, False, False)
                     End If
                 End If
             End With

@@ -866,7 +866,7 @@ Partial Public Class frm_Principal
                 System.Windows.Forms.Application.DoEvents()
                 ' The stored version is read back after the writes, so Versao_Patch_DB reflects
                 ' the database rather than the Versao argument.
-                Versao_Patch_DB = Procedures.Busca_Campo_Tabela("", "")
+                Versao_Patch_DB = Procedures.Busca_Campo_Tabela("", "", "")
                 ' History is recorded even when the store block above failed.
                 Me.Historico_Atualizacao(Versao, "")
             End If

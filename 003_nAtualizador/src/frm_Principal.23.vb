@@ -62,16 +62,18 @@ Partial Public Class frm_Principal
             Call Carrega_Configuracao()
 
             'Verifica arquivo de configuração
-            If System.IO.File.Exists(My.Application.Info.DirectoryPath & "\configuracao.config") = False Then
+            If System.IO.File.Exists(My.Application.Info.DirectoryPath & "\config-atualizador.xml") = False Then
                 frm_Login_Configuracao.ShowDialog()
                 ' Still missing after the dialog means no configuration could be made, so the
                 ' program exits.
-                If System.IO.File.Exists(My.Application.Info.DirectoryPath & "\configuracao.config") = False Then
+                If System.IO.File.Exists(My.Application.Info.DirectoryPath & "\config-atualizador.xml") = False Then
                     Call MsgBox("Erro na criação do arquivo de configuração.", MsgBoxStyle.Critical, My.Application.Info.Title)
                     Windows.Forms.Application.Exit()
                     Exit Sub
                 End If
             End If
+
+            Call Carrega_Config_Atualizador()
 
             ' Settings are loaded into the fields only when repositorio.zip is present.
             If System.IO.File.Exists(My.Application.Info.DirectoryPath & "\repositorio.zip") = True Then
@@ -133,6 +135,26 @@ Partial Public Class frm_Principal
         End Try
     End Sub
 
+#End Region
+
+#Region "Configuração do Atualizador"
+    ''' <summary>
+    ''' Update source and client folders from config-atualizador.xml, by position as
+    ''' frm_Login_Configuracao writes them.
+    ''' </summary>
+    Private Sub Carrega_Config_Atualizador()
+        Dim xmlAtualizador As New System.Xml.XmlDocument
+        xmlAtualizador.XmlResolver = Nothing
+        xmlAtualizador.Load(My.Application.Info.DirectoryPath & "\config-atualizador.xml")
+        Dim NodeAtualizador As XmlNode = xmlAtualizador.SelectSingleNode("/configuration/Atualizador")
+        If NodeAtualizador IsNot Nothing Then
+            URL = NodeAtualizador.ChildNodes.Item(0).InnerText
+            Dir_nMivorio = NodeAtualizador.ChildNodes.Item(1).InnerText
+            Dir_Backup = NodeAtualizador.ChildNodes.Item(2).InnerText
+            ' Package names are joined to the folder with no separator.
+            If Dir_nMivorio <> "" And Not Dir_nMivorio.EndsWith("\") Then Dir_nMivorio &= "\"
+        End If
+    End Sub
 #End Region
 
 #Region "Rotinas"

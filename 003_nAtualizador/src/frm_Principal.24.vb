@@ -178,6 +178,188 @@ Partial Public Class frm_Principal
 
     End Sub
 
+    ''' <summary>
+    ''' Welcome screen: shows the selection panel with its component boxes (the reverse of Voltar).
+    ''' Selection panel: runs the update that the boxes ask for. Packages are fetched and unpacked
+    ''' unless only the database is chosen; the database is upgraded when Somente Base, Base de Dados
+    ''' or Versão Completa is checked, on the connection chosen in cmb_Conexao.
+    ''' </summary>
+    Private Sub btn_Avancar_Click(sender As Object, e As EventArgs) Handles btn_Avancar.Click
+
+        If Not btn_Avancar.Enabled Then
+            Exit Sub
+        End If
+
+        ' Voltar is enabled only on the selection step (as btn_Cancela_Proxy tells the two apart).
+        If Not btn_Voltar.Enabled Then
+            ' The welcome choices stay as made until Voltar.
+            X_Rede_Local.Enabled = False
+            X_Link_Alernativo.Enabled = False
+
+            pnl_BemVindo.Visible = False
+            pnl_Selecao.Visible = True
+
+            btn_Voltar.Enabled = True
+            btn_Ultima_Versao_Atualizador.Enabled = True
+            btn_Ultima_Versao_Servidor_Aplicacao.Enabled = True
+
+            X_Proxy.Visible = True
+            X_Versao_Completa.Visible = True
+            X_BaseDados.Visible = True
+            X_SomenteDB.Visible = True
+            X_Suporte.Visible = True
+            X_Mivorio_Empresarial.Visible = True
+            X_Mivorio_Empresarial_Cereais.Visible = True
+            X_Mivorio_Empresarial_PDV.Visible = True
+            X_Mivorio_Empresarial_CTE.Visible = True
+            X_Servidor_Aplicacao.Visible = True
+            X_Relatorio_Grafico.Visible = True
+            X_Relatorio_Texto.Visible = True
+            X_Schemas_NFE.Visible = True
+            X_Schemas_CCe.Visible = True
+            X_Schemas_MDe.Visible = True
+            X_Schemas_NFSE.Visible = True
+            X_Schemas_CTE.Visible = True
+            X_Suporte_OnLine_CQS.Visible = True
+            X_Biblioteca.Visible = True
+
+            ' Origin 1 (Rede Local) shows the folder, filled with the configured source.
+            cmb_Origem.SelectedIndex = If(X_Rede_Local.Checked, 1, 0)
+            Call Carrega_Combo()
+            Exit Sub
+        End If
+
+        Dim X_Banco As Boolean = X_SomenteDB.Checked Or X_BaseDados.Checked Or X_Versao_Completa.Checked
+
+        If X_Banco And cmb_Conexao.SelectedIndex <= 0 Then
+            Provider_Erro(ErrorProvider, cmb_Conexao, "Selecione a conexão da base de dados.")
+            Exit Sub
+        End If
+        Provider_Erro(ErrorProvider, cmb_Conexao, "")
+
+        If cmb_Origem.SelectedIndex = 1 And Trim(txt_Caminho.Text) <> "" Then
+            URL = txt_Caminho.Text.TrimEnd("\"c) & "\"
+        End If
+
+        If Trim(URL) = "" Or Trim(Dir_Backup) = "" Or Trim(Dir_nMivorio) = "" Then
+            MsgBox(My.Resources.A_Menssagem_0026, MsgBoxStyle.Critical, My.Application.Info.Title)
+            Exit Sub
+        End If
+
+        btn_Avancar.Enabled = False
+        btn_Voltar.Enabled = False
+        btn_Cancelar.Enabled = False
+        Erros = ""
+
+        Try
+            If Not X_SomenteDB.Checked Then
+                Call Baixa_Pacotes()
+                Call Pasta_Atualizacao()
+            End If
+
+            If X_Banco Then
+                Call Conectar()
+                If Busca_Programa_Aberto() Then
+                    Call Verifica_Personalizacao_Modulos()
+                    Call Compara_Tabelas()
+                    Call New Global.nAtualizador.Atualiza_Procedures().Update_SQLProcedures()
+                    Call Carrega_Vetor_Alteracoes_Procedures()
+                    Call Carrega_Vetor_Alteracoes_Views_Cryptografadas()
+                    If X_Mivorio_Empresarial_PDV.Checked Then Call Atualiza_Scripts_PDV()
+                    If Verifica_Database_Log() Then Call Compara_Tabelas_Log()
+
+                    ' Data fixes.
+                    Call Set_MD5()
+                    Call Gerar_PEFIN_Naturezas()
+                    Call Gerar_PEFIN_Baixas()
+                    Call Update_CST()
+                    Call Atualiza_Tabela_Frete()
+                    Call Eventos_NFE()
+                    Call Gera_NBS()
+                    Call Set_IBPT_NCM()
+                    Call Set_IBPT_NBS()
+                    Call Atualiza_Data_Compra_Venda_Entidades()
+                    Call Limpa_Tabela_Temporaria()
+
+                    Call Arquivo_Log_Database(False)
+                    Call Arquivo_Log_PatchDB(False)
+                    btn_LogDatabase.Enabled = True
+                    btn_LogPatchDB.Enabled = True
+                Else
+                    lst_Atualizacao.Items.Add("Existem programas conectados a esta base de dados. Feche-os e tente novamente.")
+                End If
+            End If
+
+            ' The shortcuts are made for the companies of the chosen connection.
+            If Not X_SomenteDB.Checked And cmb_Conexao.SelectedIndex > 0 Then
+                Call Configura_Atalhos_Sistema()
+            End If
+
+            lbl_Informacao.Text = "Atualização concluída"
+            lst_Atualizacao.Items.Add("Atualização concluída")
+            lst_Atualizacao.SetSelected(lst_Atualizacao.Items.Count - 1, True)
+            st_Status.Text = "Pronto"
+        Catch ex As Exception
+            Trata_Erros(ex.Message & "  Método:" & System.Reflection.MethodBase.GetCurrentMethod().Name)
+        End Try
+
+        btn_Cancelar.Enabled = True
+
+    End Sub
+
+    ''' <summary>
+    ''' Brings the packages that Pasta_Atualizacao unpacks from the update source into Dir_nMivorio:
+    ''' copied from the folder of the local network, else downloaded from URL (HTTP or FTP, through the
+    ''' proxy when it is checked). A package the source does not hold is skipped.
+    ''' </summary>
+    Private Sub Baixa_Pacotes()
+
+        Dim Pacotes As New List(Of String) From {"calviFen.zip", "calviFenPro.zip", "calviFenAutImg.zip", "calviFenDirAut.ZIP",
+                                                  "calviFenLayout.zip", "calviFenLayoutExpress.zip", "nPlugAuto.zip",
+                                                  "CarregaAtualizador.zip", "Updates.ZIP"}
+        For Nr As Integer = 1 To 29
+            Pacotes.Add("Arquivo_" & Nr.ToString("00") & ".dat")
+        Next
+
+        Dim Cliente As New System.Net.WebClient
+        If X_Proxy.Checked Then
+            If Trim(txt_Servidor.Text) = "" Or Trim(txt_Porta.Text) = "" Or IsNumeric(txt_Porta.Text) = False Then
+                Throw New Exception(My.Resources.A_Menssagem_0014)
+            End If
+            Cliente.Proxy = New System.Net.WebProxy(txt_Servidor.Text, Convert.ToInt32(txt_Porta.Text)) With {
+                .Credentials = New System.Net.NetworkCredential(txt_Usuario.Text, txt_Senha.Text, "")}
+        End If
+
+        If System.IO.Directory.Exists(Dir_nMivorio) = False Then
+            System.IO.Directory.CreateDirectory(Dir_nMivorio)
+        End If
+
+        lbl_Informacao.Text = "Baixando os arquivos da atualização"
+        bar_Progresso.Value = 0
+        bar_Progresso.Maximum = Pacotes.Count
+
+        For Each Pacote As String In Pacotes
+            st_Status.Text = "Baixando " & Pacote
+            Application.DoEvents()
+            If cmb_Origem.SelectedIndex = 1 Then
+                If System.IO.File.Exists(URL & Pacote) Then
+                    System.IO.File.Copy(URL & Pacote, Dir_nMivorio & Pacote, True)
+                    lst_Atualizacao.Items.Add(Pacote)
+                End If
+            Else
+                Try
+                    Cliente.DownloadFile(URL & Pacote, Dir_nMivorio & Pacote)
+                    lst_Atualizacao.Items.Add(Pacote)
+                Catch ex As System.Net.WebException When ex.Response IsNot Nothing
+                    ' The server answered that it does not hold this package.
+                    If System.IO.File.Exists(Dir_nMivorio & Pacote) Then System.IO.File.Delete(Dir_nMivorio & Pacote)
+                End Try
+            End If
+            bar_Progresso.Value += 1
+        Next
+
+    End Sub
+
     Private Sub btn_Cancelar_Click(sender As Object, e As EventArgs) Handles btn_Cancelar.Click
         If Not btn_Cancelar.Enabled Then
             Exit Sub
@@ -340,6 +522,7 @@ Partial Public Class frm_Principal
     Private Sub btn_Configurar_Click(sender As Object, e As EventArgs) Handles btn_Configurar.Click
 
         frm_Login_Configuracao.ShowDialog()
+        Call Carrega_Config_Atualizador()
 
     End Sub
 

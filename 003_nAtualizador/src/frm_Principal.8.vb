@@ -268,7 +268,7 @@ Partial Public Class frm_Principal
 
             Dim nodeReponse As XmlNode
             ' Picks the server entry whose IdCodigo matches the text chosen in cmb_Conexao.
-            nodeReponse = xmlXBanco.SelectSingleNode("//XBanco/XServidor[@IdCodigo='" + cmb_Conexao.Text) 'traz o nó da aplicação selecionada
+            nodeReponse = xmlXBanco.SelectSingleNode("//XBanco/XServidor[@IdCodigo='" + cmb_Conexao.Text + "']") 'traz o nó da aplicação selecionada
 
             ' When no entry matches, the fields keep their previous values (empty on the first
             ' call) and the connection below is still attempted with them.
