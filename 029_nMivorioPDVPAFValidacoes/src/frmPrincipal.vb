@@ -17,7 +17,7 @@ Public Class frmPrincipal
         If Not System.IO.File.Exists(My.Application.Info.DirectoryPath & "\ConfigECF.txt") Then
             EcfConectada = False
         End If
-        Dim CriptografiaServico As New Mivorio.Empresarial.Bibliotecas.Criptografias.CriptografiaServico
+        Dim CriptografiaServico As New jalneMex.Cryptografia
 
         If EcfConectada Then
             Dim arqconfECF() As String
@@ -112,7 +112,7 @@ Public Class frmPrincipal
         Dim EnderecoServidor As String = String.Empty
         Dim NomeBanco As String = String.Empty
         Dim ConexaoBanco As String = String.Empty
-        Dim Criptografia As New Mivorio.Empresarial.Bibliotecas.Criptografias.CriptografiaServico
+        Dim Criptografia As New jalneMex.Cryptografia
 
         If System.IO.File.Exists(My.Application.Info.DirectoryPath & "\conexao.xml") Then
             Doc_XML.Load(My.Application.Info.DirectoryPath & "\conexao.xml")
@@ -146,7 +146,8 @@ Public Class frmPrincipal
 #End Region
 
     Private Sub frmPrincipal_Closing(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
-        CnBanco.Close()
+        ' Without conexao.xml the connection was never opened, and closing a closed one fails.
+        If CnBanco IsNot Nothing AndAlso CnBanco.State = 1 Then CnBanco.Close()
         CnBanco = Nothing
     End Sub
 
