@@ -478,38 +478,8 @@ namespace Mivorio.Empresarial.UI.ViewModels.Financeiro
                 return;
             }
 
-            foreach (var reg in registrosSistema)
-            {
-
-                foreach (var item in registrosArquivo)
-                {
-                    // A statement line matches a system record when the document number and the
-                    // absolute amount are equal. The statement stores debits as negative values,
-                    // and valorPositivo is compared against vlLancamento.
-                    Boolean retorno = item.nrDocumento == reg.nrDocumento && item.valorPositivo() == reg.vlLancamento;
-
-                    // For bank id 237 the date must also be equal. For every other bank the date
-                    // plays no part in matching.
-                    if (item.idBanco == 237)
-                    {
-                        retorno &= item.data == reg.data;
-                    }
-
-                    // The first matching statement line wins. The inner loop stops there, so each
-                    // system record takes the operation type of at most one line.
-                    if (retorno)
-                    {
-                        reg.operacao = item.tipo;
-                        reg.encontrado = true;
-                        // Matched records are pre-selected so that executarConciliacao picks them
-                        // up without manual marking.
-                        reg.selecionar = true;
-                        item.encontrado = true;
-                        break;
-                    }
-                }
-            }
-
+            // Marks the system records matched by a statement line (service rule).
+            servico.verificarRegistrosIguais(registrosArquivo, registrosSistema);
 
             // The whole view is refreshed so that the row colours driven by encontrado update.
             OnPropertyChanged(null);

@@ -1,4 +1,5 @@
 using Mivorio.Empresarial.Servico;
+using Mivorio.Empresarial.UI.Resources.Helpers;
 using System;
 using System.ComponentModel;
 using System.Windows;
