@@ -450,8 +450,10 @@ Partial Public Module Procedures
             Application.DoEvents()
 
             ' Release the memory no longer being used by the application.
-            Dim myProcess As Process = System.Diagnostics.Process.GetCurrentProcess()
-            SetProcessWorkingSetSize(myProcess.Handle, -1, -1)
+            If (Environment.OSVersion.Platform = PlatformID.Win32NT) Then
+                Dim myProcess As Process = System.Diagnostics.Process.GetCurrentProcess()
+                SetProcessWorkingSetSize(myProcess.Handle, -1, -1)
+            End If
 
             st_Status.Text = "Pronto."
             Application.DoEvents()

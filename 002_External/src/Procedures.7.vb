@@ -3,7 +3,6 @@ Imports Microsoft.Win32
 Imports ADODB
 
 Partial Public Module Procedures
-    Private Property btn_Colunas_Grid_Normal As ToolStripButton
     ''' <summary>
     ''' Only forms named below get the button; other forms are left untouched. Only controls placed
     ''' directly on the form are searched, so a toolbar inside a panel or other container is not

@@ -32,7 +32,7 @@ Partial Public Module Procedures
 
 #Region " Botão Configura Campos MDI "
 
-    Private Sub btn_Configura_Campos_MDI()
+    Private Sub btn_Configura_Campos_ONCLICK()
 
         Try
 

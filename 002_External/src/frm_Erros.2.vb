@@ -4,19 +4,38 @@ Partial Public Class frm_Erros
     Inherits System.Windows.Forms.Form
 
 #Region "Declaração"
-    ''' <summary>
-    ''' Must hold a Connection instance before Conectar_Remoto runs. A Nothing reference fails at
-    ''' the State check and ends in the Catch.
-    ''' </summary>
-    Dim CnBanco_Limpa As Connection
+    Dim CnBanco_Limpa As New Connection
     Friend WithEvents st_Status As System.Windows.Forms.ToolStripStatusLabel
+    ''' <summary>
+    ''' Tables and views that Atualiza_Scripts compares with the remote clean database.
+    ''' </summary>
+    Private Vetor_Tabela() As String
+    Private Vetor_View() As String
+#End Region
+
+#Region "Carrega Tabelas e Views a Corrigir"
+    ''' <summary>
+    ''' The screen's table and view are the ones Informacao_Tabelas last recorded in Ds_Tabela and
+    ''' Ds_View; Atualiza_Scripts then brings their local structure in line with the remote one.
+    ''' </summary>
+    Private Sub Carrega_Vetor_Correcoes(ByVal Ds_Nome_Formulario As String)
+        Try
+            st_Status.Text = "Aguarde... Carregando Tabelas do Programa " & Ds_Nome_Formulario & "."
+            Application.DoEvents()
+            Vetor_Tabela = New String() {Variaveis.Ds_Tabela & ""}
+            Vetor_View = New String() {Variaveis.Ds_View & ""}
+            Atualiza_Scripts()
+        Catch ex As Exception
+            Procedures.Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, "")
+        End Try
+    End Sub
 #End Region
 
 #Region "Conectar Servidor Remoto - Final da Manutenção"
     Private Sub Conectar_Remoto()
         Try
             Dim Cnn_String As String = ""
-            Cnn_String = "Provider=SQLOLEDB.1;Password=<password>;Persist Security Info = True; User ID = usuario_app;Initial Catalog = Limpa; Data Source = 203.0.113.10,391"
+            Cnn_String = "Provider=SQLOLEDB.1;Password=<password>;Persist Security Info = True; User ID = usuario_app;Initial Catalog = Limpa; Data Source = " & My.Settings.Servidor_Limpa
             st_Status.Text = "Aguarde... Abrindo Conexão Servidor Remoto."
             ' Lets the status label repaint before the blocking Open.
             Application.DoEvents()

@@ -35,6 +35,13 @@ namespace Mivorio.Empresarial.IntegracaoTalroLix
         private string _urlBase = "";   //define qual base será usada, gateway ou api-talrolix
 
         /// <summary>
+        /// The two gateway hosts the constructor flag chooses between; a run may point them at
+        /// another host.
+        /// </summary>
+        public static string UrlGateway { get; set; } = "https://gateway.apiserpro.serpro.gov.br";
+        public static string UrlApiGateway { get; set; } = "https://apigateway.serpro.gov.br";
+
+        /// <summary>
         /// TLS is set before any request because ServicePointManager.SecurityProtocol is
         /// process-wide and affects every other HTTP client in the application too.
         /// </summary>
@@ -44,7 +51,7 @@ namespace Mivorio.Empresarial.IntegracaoTalroLix
             ConfigurarTLS();
             _certificado = certificado;
             _utilizaApiSerpro = utilizaSerpro;
-            _urlBase = utilizaSerpro ? "https://gateway.apiserpro.serpro.gov.br" : "https://apigateway.serpro.gov.br";
+            _urlBase = utilizaSerpro ? UrlGateway : UrlApiGateway;
         }
 
         /// <summary>

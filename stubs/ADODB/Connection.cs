@@ -37,11 +37,14 @@ namespace ADODB
             set { _defaultDatabase = value ?? ""; if (Db != null && Db.State == ConnectionState.Open && value != "") Run(() => Db.ChangeDatabase(value)); }
         }
 
-        public void Open(string ConnectionString = "")
+        public void Open(string ConnectionString = "", string UserID = "", string Password = "", int Options = -1)
         {
             if (State != 0) throw Fail("Operation is not allowed when the object is open.");
             if (!string.IsNullOrEmpty(ConnectionString)) _connectionString = ConnectionString;
-            Db = CreateDbConnection(_connectionString, ConnectionTimeout, out IsSql);
+            var conexao = new DbConnectionStringBuilder { ConnectionString = _connectionString ?? "" };
+            if (!string.IsNullOrEmpty(UserID)) conexao["User ID"] = UserID;
+            if (!string.IsNullOrEmpty(Password)) conexao["Password"] = Password;
+            Db = CreateDbConnection(conexao.ConnectionString, ConnectionTimeout, out IsSql);
             Run(() =>
             {
                 Db.Open();

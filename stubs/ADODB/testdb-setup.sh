@@ -51,4 +51,5 @@ Port=$port
 Database=enterprise
 INI
 fi
-echo "testdb ready: Provider=MSDASQL.1;DSN=EnterpriseTest;UID=enterprise;PWD=enterprise"
+echo "Provider=MSDASQL.1;DSN=EnterpriseTest;UID=enterprise;PWD=enterprise" > /tmp/db-ready
+echo "testdb ready: $(cat /tmp/db-ready)"

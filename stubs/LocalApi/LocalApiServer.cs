@@ -20,7 +20,16 @@ namespace LocalApi
         public WebHeaderCollection Headers;
 
         public string Header(string name) => Headers[name];
-        public string QueryValue(string name) => System.Web.HttpUtility.ParseQueryString(Query ?? "")[name];
+        public string QueryValue(string name)
+        {
+            foreach (var par in (Query ?? "").Split('&'))
+            {
+                var i = par.IndexOf('=');
+                if (Uri.UnescapeDataString(i < 0 ? par : par.Substring(0, i)) == name)
+                    return i < 0 ? "" : Uri.UnescapeDataString(par.Substring(i + 1).Replace('+', ' '));
+            }
+            return null;
+        }
     }
 
     public class LocalResponse

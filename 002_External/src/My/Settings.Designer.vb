@@ -43,6 +43,16 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+
+        ''' <summary>Server of the clean "Limpa" database that frm_Erros compares the local schema with.</summary>
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("203.0.113.10,391")>  _
+        Public ReadOnly Property Servidor_Limpa() As String
+            Get
+                Return CType(Me("Servidor_Limpa"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 

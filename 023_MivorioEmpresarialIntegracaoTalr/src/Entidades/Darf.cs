@@ -14,7 +14,7 @@ namespace Mivorio.Empresarial.IntegracaoTalroLix.Entidades
         public DateTime DataVencimento;
 
         [JsonProperty(PropertyName = "numero")]
-        public long Numero;
+        public string Numero;
 
         /// <summary>
         /// Json.NET reads and writes byte arrays as base64 strings, so the document travels as

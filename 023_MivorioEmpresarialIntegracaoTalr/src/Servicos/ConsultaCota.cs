@@ -10,6 +10,8 @@ using Mivorio.Empresarial.IntegracaoTalroLix.Parametros;
 
 namespace Mivorio.Empresarial.IntegracaoTalroLix.Servicos
 {
+    using Utilitarios = nMivorio.Utils.Utilitarios;
+
     public class ConsultaCota : ServicoModel
     {
         public ConsultaCota(ApiSerPro api, int codigoUsuario) : base(api, codigoUsuario)
