@@ -1,7 +1,7 @@
 Imports System.ComponentModel
 Imports System.Reflection
 Imports System.Text
-Imports nMivorio.DeclaracaoImportacao.Entities
+Imports calviFen.DeclaracaoImportacao.Entities
 Imports dalroLor.ControleSigamNewPraticagemNegocios
 Imports Mivorio.Empresarial.DeclaracaoImportacao
 Imports Mivorio.Empresarial.Utilitarios
@@ -10,8 +10,8 @@ Partial Public Class DeclaracaoImportacaoImportarView
   Inherits Form
 
   Private Sub ImportarProdutos()
-    Dim declaracoes As List(Of nMivorio.DeclaracaoImportacao.Entities.DeclaracaoImportacao)
-    Dim mercadoriass As List(Of nMivorio.DeclaracaoImportacao.Entities.Mercadoria)
+    Dim declaracoes As List(Of calviFen.DeclaracaoImportacao.Entities.DeclaracaoImportacao)
+    Dim mercadoriass As List(Of calviFen.DeclaracaoImportacao.Entities.Mercadoria)
 
     Dim Retorno As Integer
     Dim Codigo_Ncm_Exterior As Integer
@@ -20,8 +20,8 @@ Partial Public Class DeclaracaoImportacaoImportarView
     Try
       ' This takes every row of the declaration grid, not just the selected ones. Only the
       ' selected rows of the product grid are used.
-      declaracoes = dgvPesquisa.Rows.Cast(Of DataGridViewRow)().Select(Function(row) CType(row.DataBoundItem, nMivorio.DeclaracaoImportacao.Entities.DeclaracaoImportacao)).ToList()
-      mercadoriass = dgvProdutos.SelectedRows().Cast(Of DataGridViewRow)().Select(Function(row) CType(row.DataBoundItem, nMivorio.DeclaracaoImportacao.Entities.Mercadoria)).ToList()
+      declaracoes = dgvPesquisa.Rows.Cast(Of DataGridViewRow)().Select(Function(row) CType(row.DataBoundItem, calviFen.DeclaracaoImportacao.Entities.DeclaracaoImportacao)).ToList()
+      mercadoriass = dgvProdutos.SelectedRows().Cast(Of DataGridViewRow)().Select(Function(row) CType(row.DataBoundItem, calviFen.DeclaracaoImportacao.Entities.Mercadoria)).ToList()
       If declaracoes.Count > 0 Then
         If mercadoriass.Count > 0 Then
           frm_Principal.st_Status.Text = "Aguarde... Validando Campos Obrigatórios."
@@ -66,7 +66,7 @@ Partial Public Class DeclaracaoImportacaoImportarView
           ' created only once. FirstOrDefault yields 0 for an unknown name, which triggers the
           ' lookup.
           Dim unidades As New Dictionary(Of Integer, String)()
-          For Each decImp As nMivorio.DeclaracaoImportacao.Entities.DeclaracaoImportacao In declaracoes
+          For Each decImp As calviFen.DeclaracaoImportacao.Entities.DeclaracaoImportacao In declaracoes
             Dim declaracaoImportacaoItem = decImp
             Dim codigoEntidade = ObterCodigoFornecedor(declaracaoImportacaoItem)
             ' A declined supplier stops the whole import with no message. Items created for
@@ -138,7 +138,7 @@ Partial Public Class DeclaracaoImportacaoImportarView
   ''' a Yes, isConfirmarCadastro is set False so a caller passing its own variable is not asked
   ''' again.
   ''' </summary>
-  Private Function ObterCodigoFornecedor(declaracao As nMivorio.DeclaracaoImportacao.Entities.DeclaracaoImportacao, Optional ByRef isConfirmarCadastro As Boolean = True) As Integer
+  Private Function ObterCodigoFornecedor(declaracao As calviFen.DeclaracaoImportacao.Entities.DeclaracaoImportacao, Optional ByRef isConfirmarCadastro As Boolean = True) As Integer
     Try
       Dim Retorno As Integer
       Retorno = viewModel.ObterEntidade(declaracao.FornecedorNome, True)
@@ -160,14 +160,14 @@ Partial Public Class DeclaracaoImportacaoImportarView
 
   End Function
 
-  Private Function CriarEntidade(declaracao As nMivorio.DeclaracaoImportacao.Entities.DeclaracaoImportacao, Optional isFornecedor As Boolean = True) As Integer
+  Private Function CriarEntidade(declaracao As calviFen.DeclaracaoImportacao.Entities.DeclaracaoImportacao, Optional isFornecedor As Boolean = True) As Integer
     Try
       Dim retorno As Integer
-      Dim fornecedorEntidade As nMivorio.DeclaracaoImportacao.Entities.Fornecedor
+      Dim fornecedorEntidade As calviFen.DeclaracaoImportacao.Entities.Fornecedor
       If isFornecedor Then
         fornecedorEntidade = declaracao.Fornecedor
       Else
-        fornecedorEntidade = New nMivorio.DeclaracaoImportacao.Entities.Fornecedor() 'Entidade padrão para caso ela não seja fornecedor
+        fornecedorEntidade = New calviFen.DeclaracaoImportacao.Entities.Fornecedor() 'Entidade padrão para caso ela não seja fornecedor
         fornecedorEntidade.RazaoSocial = declaracao.ViaTransporteNomeTransportador
         fornecedorEntidade.NomeFantasia = declaracao.ViaTransporteNomeTransportador
         fornecedorEntidade.Bairro = "N/I"

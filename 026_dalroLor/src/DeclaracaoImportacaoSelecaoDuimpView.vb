@@ -1,6 +1,6 @@
 Imports ADODB
 Imports System.Text.RegularExpressions
-Imports nMivorio.DeclaracaoImportacao.Entities
+Imports calviFen.DeclaracaoImportacao.Entities
 Imports Mivorio.Empresarial.BD
 Imports Mivorio.Empresarial.BD.Tabelas
 Imports Mivorio.Empresarial.BD.Tabelas.Compras
@@ -446,14 +446,14 @@ Public Class DeclaracaoImportacaoSelecaoDuimpView
         Return adicaoDuimp
     End Function
 
-    Private Function ObterPopularFornecedor(itemRetorno As ItemDuimpRetorno) As nMivorio.DeclaracaoImportacao.Entities.Fornecedor
+    Private Function ObterPopularFornecedor(itemRetorno As ItemDuimpRetorno) As calviFen.DeclaracaoImportacao.Entities.Fornecedor
 
         ' Only the first operator returned is used. With none, an empty supplier with default
         ' values is returned.
         Dim operadorEstancgeiro = _consultaDuinmpServico.BuscarOperadorEstangeiro(itemRetorno.Exportador.NiOperador, itemRetorno.Exportador.Codigo).FirstOrDefault()
 
         If operadorEstancgeiro Is Nothing Then
-            Return New nMivorio.DeclaracaoImportacao.Entities.Fornecedor()
+            Return New calviFen.DeclaracaoImportacao.Entities.Fornecedor()
         End If
 
         ' The registered entity is matched by the operator's name, not by an identifier.
@@ -464,7 +464,7 @@ Public Class DeclaracaoImportacaoSelecaoDuimpView
         ' IIf evaluates both branches, which is why the entity branch uses null-conditional access
         ' even though the entity was checked. When no registered entity matches, the name and
         ' address come from the foreign operator; otherwise they come from the entity.
-        Dim fornecedorRetorno = New nMivorio.DeclaracaoImportacao.Entities.Fornecedor With {.RazaoSocial = IIf(entidadeFornecedor Is Nothing, operadorEstancgeiro.Nome, If(entidadeFornecedor?.Nome, String.Empty)),
+        Dim fornecedorRetorno = New calviFen.DeclaracaoImportacao.Entities.Fornecedor With {.RazaoSocial = IIf(entidadeFornecedor Is Nothing, operadorEstancgeiro.Nome, If(entidadeFornecedor?.Nome, String.Empty)),
                                                        .NomeFantasia = IIf(entidadeFornecedor Is Nothing, operadorEstancgeiro.Nome, If(entidadeFornecedor?.Nome, String.Empty)),
                                                        .PaisNome = IIf(entidadeFornecedor Is Nothing, If(paisFornecedor?.DescricaoPais, String.Empty), If(entidadeFornecedor?.Cidades?.Estados?.EnderecosPaises?.DescricaoPais, String.Empty)),
                                                        .PaisBacen = IIf(entidadeFornecedor Is Nothing, If(paisFornecedor?.CodigoBacen, 0), If(entidadeFornecedor?.Cidades?.Estados?.EnderecosPaises?.CodigoPaisBacen, String.Empty)),

@@ -2,7 +2,7 @@ Imports ADODB
 Imports Mivorio.Empresarial.BD
 Imports Mivorio.Empresarial.Libraries
 Imports Mivorio.Empresarial.Repositorio
-Imports nMivorio.DeclaracaoImportacao.Entities
+Imports calviFen.DeclaracaoImportacao.Entities
 
 
 Public Class DeclaracaoImportacaoSelecaoDuimpViewModel
@@ -17,7 +17,7 @@ Public Class DeclaracaoImportacaoSelecaoDuimpViewModel
             declaracoes = Nothing
             If System.IO.File.Exists(xmlPath) Then
                 Using reader As New IO.StreamReader(xmlPath, System.Text.Encoding.UTF8)
-                    Dim di As DeclaracaoImportacao = nMivorio.DeclaracaoImportacao.Services.DeclaracaoImportacao.LerDeclaracaoImposto(reader.ReadToEnd())
+                    Dim di As DeclaracaoImportacao = calviFen.DeclaracaoImportacao.Services.DeclaracaoImportacao.LerDeclaracaoImposto(reader.ReadToEnd())
                     declaracoes = New List(Of DeclaracaoImportacao)
                     declaracoes.Add(di)
                 End Using

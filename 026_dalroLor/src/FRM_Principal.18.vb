@@ -8,7 +8,7 @@ Imports Mivorio.Empresarial.IntegracaoApiPE
 Imports Mivorio.Empresarial.IntegracaoDeskManager
 Imports Mivorio.Empresarial.IntegracaoDUIMP
 Imports Mivorio.Empresarial.TalsaRo
-Imports nMivorio.IntegracaoContabil
+Imports calviFen.IntegracaoContabil
 Imports nMivorio.Feed
 Imports nMivorio.ServicosBancarios
 

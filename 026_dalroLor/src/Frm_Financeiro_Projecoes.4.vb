@@ -7,7 +7,6 @@ Imports Mivorio.Empresarial.Repositorio.Financeiro
 Partial Public Class frm_Financeiro_Projecoes
     Inherits System.Windows.Forms.Form
 
-    Dim X_Permitir_Gerar_Contas_APagar_APartir_da_Projecao_Financeira As Boolean
 
 #Region "Teclas de Funcao KeyDown"
     Private Sub frm_Financeiro_Projecoes_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown

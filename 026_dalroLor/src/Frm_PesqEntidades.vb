@@ -25,7 +25,7 @@ Partial Public Class frm_PesqEntidades
     ''' Handlers subscribe with AddHandler or through a WithEvents reference to this form. With no
     ''' subscriber, RaiseEvent does nothing.
     ''' </summary>
-    Public Event SelecionarConcluido As SelecionarConcluidoEventHandler
+    Public Event SelecionarConcluido As frm_PesqPadrao.SelecionarConcluidoEventHandler
 
     ''' <summary>
     ''' These are public fields with no check here, so any caller may set, replace or clear these

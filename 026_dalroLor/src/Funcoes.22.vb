@@ -69,7 +69,7 @@ Partial Public Module Funcoes
                                                                    ByVal codigoItem As String,
                                                                    ByVal numeroOrigem As Long,
                                                                    ByVal valorRegraIpi As String,
-                                                                    ByVal valorPauta)
+                                                                    ByVal valorPauta As Object)
 
 
         If Not String.IsNullOrWhiteSpace(valorRegraIpi) Then
@@ -103,8 +103,8 @@ Partial Public Module Funcoes
                                                                     ByVal codigoItem As String,
                                                                     ByVal numeroOrigem As Long,
                                                                     ByVal valorRegraIcms As String,
-                                                                    ByVal valorPauta,
-                                                                     ByVal isIcmsTotalNf)
+                                                                    ByVal valorPauta As Object,
+                                                                     ByVal isIcmsTotalNf As Object)
 
 
         If Not String.IsNullOrWhiteSpace(valorRegraIcms) Then
@@ -153,7 +153,7 @@ Partial Public Module Funcoes
                                                                                           ByVal codigoItem As String,
                                                                                           ByVal numeroOrigem As Long,
                                                                                           ByVal valorRegraIcmsST As String,
-                                                                                          ByVal valorPauta)
+                                                                                          ByVal valorPauta As Object)
 
 
         If Not String.IsNullOrWhiteSpace(valorRegraIcmsST) Then
@@ -190,7 +190,7 @@ Partial Public Module Funcoes
                                                                       ByVal codigoItem As String,
                                                                       ByVal numeroOrigem As Long,
                                                                       ByVal valorRegraBaseIpi As String,
-                                                                      ByVal valorPauta)
+                                                                      ByVal valorPauta As Object)
 
 
         If Not String.IsNullOrWhiteSpace(valorRegraBaseIpi) Then

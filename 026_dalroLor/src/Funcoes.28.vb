@@ -17,7 +17,6 @@ Imports Mivorio.ViaCep
 
 Partial Public Module Funcoes
 
-    Public logradouro, cep, bairro, uf As String
 
     ''' <summary>
     ''' Fills street, district, city/state and city code from the CEP. Ds_UF is set only when a

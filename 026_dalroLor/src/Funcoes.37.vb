@@ -10,9 +10,9 @@ Imports Microsoft.Win32
 Imports dalroLor.my
 Imports nMivorio.Core.Dominio
 Imports nMivorio.Core.Helpers
-Imports nMivorio.DeclaracaoImportacao.Dominio
+Imports calviFen.DeclaracaoImportacao.Dominio
 Imports nMivorio.Feed.Dominio
-Imports nMivorio.IntegracaoContabil.Dominio
+Imports calviFen.IntegracaoContabil.Dominio
 Imports nMivorio.ServicosBancarios.Dominio
 Imports dalroLor.Formularios
 Imports Mivorio.Empresarial

@@ -29,7 +29,6 @@ Imports Mivorio.Empresarial.Negocios.Rentabilidade
 
 Partial Public Module Funcoes
 
-    Public numero As String
     Public Sub Calcula_Melhor_Dia_Forma_Pagamento(Cd_Forma_Pagamento As Long, ByRef Nr_Melhor_Dia As String)
 
         Try
@@ -120,7 +119,7 @@ Partial Public Module Funcoes
             Dim c As Boolean = False
             For Each ctl As Control In ControleInterno
                 If ctl.HasChildren = True Then
-                    Verifica_ErrorProvider_Interno(New List(Of Control)(nMivorio.Configuracoes.Configuracao.Obter_Controles(Of Control)(ctl).OrderBy(Function(ctrl) ctrl.TabIndex)), Provider)
+                    Verifica_ErrorProvider_Interno(New List(Of Control)(calviFen.Configuracoes.Configuracao.Obter_Controles(Of Control)(ctl).OrderBy(Function(ctrl) ctrl.TabIndex)), Provider)
                 Else
                     ' TypeName returns the exact runtime class name, so controls derived from
                     ' TextBox or ComboBox fall through unchecked.
@@ -155,10 +154,10 @@ Partial Public Module Funcoes
         Dim Resultado As Boolean = False
 
         'VERIFICA OS CAMPOS 'textBox'
-        Dim textBoxes As List(Of Control) = New List(Of Control)(nMivorio.Configuracoes.Configuracao.Obter_Controles(Of TextBox)(Formulario).OrderBy(Function(ctrl) ctrl.TabIndex))
+        Dim textBoxes As List(Of Control) = New List(Of Control)(calviFen.Configuracoes.Configuracao.Obter_Controles(Of TextBox)(Formulario).OrderBy(Function(ctrl) ctrl.TabIndex))
 
         'VERIFICA AS CAIXAS Combo
-        Dim comboBoxes As List(Of Control) = New List(Of Control)(nMivorio.Configuracoes.Configuracao.Obter_Controles(Of ComboBox)(Formulario).OrderBy(Function(ctrl) ctrl.TabIndex))
+        Dim comboBoxes As List(Of Control) = New List(Of Control)(calviFen.Configuracoes.Configuracao.Obter_Controles(Of ComboBox)(Formulario).OrderBy(Function(ctrl) ctrl.TabIndex))
 
         Try
 

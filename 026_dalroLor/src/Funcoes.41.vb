@@ -14,7 +14,6 @@ Imports System.Windows.Forms.VisualStyles.VisualStyleElement
 
 Partial Module Funcoes
 
-    Public situacao As String
 
     Public Function ReordenarCodigoItens(tabela As String, filtro As String)
 

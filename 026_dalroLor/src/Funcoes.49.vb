@@ -8,7 +8,6 @@ Imports Mivorio.Empresarial.Utilitarios.Enums.Integracoes
 
 Partial Public Module Funcoes
 
-    Public email As String
 
 #Region "Métodos Públicos"
 

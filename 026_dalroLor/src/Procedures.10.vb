@@ -24,7 +24,7 @@ Imports Mivorio.Empresarial.IntegracaoApiPE
 Imports Mivorio.Empresarial.IntegracaoDeskManager
 Imports System.Runtime.InteropServices.ComTypes
 Imports IntegradorTerceiroDocFiscal.EntitiesDocFiscal
-Imports nMivorio.DeclaracaoImportacao
+Imports calviFen.DeclaracaoImportacao
 Imports Mivorio.ViaCep.Dtos
 
 Partial Module Procedures

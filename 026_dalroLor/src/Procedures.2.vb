@@ -6,7 +6,7 @@ Imports System.Net.Http.Headers
 Imports nMivorio.ServicosBancarios.Interface
 Imports nMivorio.ServicosBancarios
 Imports Mivorio.Empresarial.Entities
-Imports nMivorio.DeclaracaoImportacao.ADI
+Imports calviFen.DeclaracaoImportacao.ADI
 Imports System.Security.Policy
 
 Partial Public Module Procedures

@@ -8,7 +8,7 @@ Imports dalroLor.Variaveis
 Imports System.Windows.Shell
 Imports Newtonsoft.Json
 Imports Mivorio.Empresarial.Entities
-Imports nMivorio.Configuracoes
+Imports calviFen.Configuracoes
 
 Partial Public Module Procedures
     Public Function Get_DeadLock(Ds_Natureza_Evento As String, Ds_Formulario As String, Erro As String) As Boolean

@@ -203,7 +203,7 @@ Public Module Procedures
 
         Try
 
-            Dim controlesFormulário As List(Of Control) = nMivorio.Configuracoes.Configuracao.Obter_Controles(Of TextBox)(Formulario)
+            Dim controlesFormulário As List(Of Control) = calviFen.Configuracoes.Configuracao.Obter_Controles(Of TextBox)(Formulario)
 
             For Each ctrl As Control In controlesFormulário
 
@@ -291,10 +291,10 @@ Public Module Procedures
 
             Funcoes.Set_Informacoes_Extras(Formulario, Nothing, New Opcoes_Informacoes_Extras(True))
 
-            Dim ControlesInterface As List(Of Control) = nMivorio.Configuracoes.Configuracao.Obter_Controles(Of Control)(Formulario)
+            Dim ControlesInterface As List(Of Control) = calviFen.Configuracoes.Configuracao.Obter_Controles(Of Control)(Formulario)
 
             ' Controls are formatted in tab order.
-            nMivorio.Configuracoes.Configuracao.Formatar_Controles(New List(Of Control)(ControlesInterface.OrderBy(Function(ctrl) ctrl.TabIndex)))
+            calviFen.Configuracoes.Configuracao.Formatar_Controles(New List(Of Control)(ControlesInterface.OrderBy(Function(ctrl) ctrl.TabIndex)))
 
             frm_Principal.st_Status.Text = "Pronto."
             Cursor.Current = Cursors.Default

@@ -3,7 +3,7 @@ Imports ADODB
 Imports System.Runtime.InteropServices.Marshal
 Imports System.Drawing.Printing
 Imports System.Text
-Imports nMivorio.IntegracaoContabil
+Imports calviFen.IntegracaoContabil
 Imports Mivorio.Empresarial.DBO
 
 Partial Module Procedures

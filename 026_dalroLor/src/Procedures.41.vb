@@ -224,7 +224,7 @@ Partial Public Module Procedures
     ''' codigoClassificacao and codigoEstado are untyped (Object) and are written into the SQL
     ''' exactly as their string form.
     ''' </summary>
-    Private Function GerarSqlIcmsPesquisa(codigoMaterial As Integer, codigoClassificacao, codigoEstado) As String
+    Private Function GerarSqlIcmsPesquisa(codigoMaterial As Integer, codigoClassificacao As Object, codigoEstado As Object) As String
         Dim sql As New StringBuilder
 
         sql.AppendLine("SELECT NR_PERCENTUAL_ICMS_COMPLEMENTAR FROM TBL_MATERIAIS")

@@ -1,7 +1,7 @@
 Imports ADODB
 Imports BLL
 Imports MivorioRestClient
-Imports nMivorio.IntegracaoContabil
+Imports calviFen.IntegracaoContabil
 Imports jalneMex
 Imports Mivorio.Empresarial.Configuracoes
 Imports Mivorio.Empresarial.Notas

@@ -376,7 +376,7 @@ Partial Public Module Procedures
         FormularioPesquisa = Nothing
     End Sub
 
-    Private WithEvents btn_Colunas_Grid, btn_Configura_Coluna_Grid_Grupo, btn_Adiciona_Filtro, btn_Configura_Combo_Filtro As ToolStripButton
+    Private WithEvents btn_Colunas_Grid As ToolStripButton
     ''' <summary>
     ''' Only controls directly on the form, and panels directly on it, are searched. The type checks
     ''' use exact type equality, so subclasses of DataGridView, Panel or BindingNavigator are

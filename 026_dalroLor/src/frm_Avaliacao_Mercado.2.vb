@@ -6,12 +6,6 @@ Partial Public Class frm_Avaliacao_Mercado
 
 #Region "Declaração de Variáveis"
 
-    ''' <summary>
-    ''' The three margins are kept as text and are saved only when they are numeric, otherwise as
-    ''' NULL. The two arrays hold the screen's values now and at the last save, for change history.
-    ''' </summary>
-    Private Vl_Margem_Custo_Medio As String, Vl_Margem_Maior As String, Vl_Margem_Menor As String,
-        Vetor_Dados_Atual() As String, Vetor_Dados_Anterior() As String
 
 #End Region
 

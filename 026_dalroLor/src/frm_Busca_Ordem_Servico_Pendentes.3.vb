@@ -67,7 +67,7 @@ Partial Public Class frm_Busca_Ordem_Servico_Pendentes
 
                     ' When a client appears more than once in the list, the first entry supplies
                     ' the value.
-                    _ListaEntidades = From c In Lista_Limite_Credito_Entidade Where c.CD_CLIENTE = dgv_Pesquisa.Rows(_Item).Cells("CD_CLIENTE").Value
+                    _ListaEntidades = From c In Lista_Limite_Credito_Entidade Where c.CD_ENTIDADE = dgv_Pesquisa.Rows(_Item).Cells("CD_CLIENTE").Value
 
                     If _ListaEntidades.Count > 0 Then
                         dgv_Pesquisa.Rows(_Item).Cells("VL_LIMITE_CREDITO").Value = _ListaEntidades(0).VL_LIMITE

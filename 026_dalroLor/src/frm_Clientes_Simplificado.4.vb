@@ -10,7 +10,7 @@ Imports Mivorio.SuporteOnline
 Imports Mivorio.Empresarial.Bibliotecas
 Imports nMivorio.ServicosBancarios
 Imports Mivorio.Empresarial.Design.ViewModels
-Imports nMivorio.DeclaracaoImportacao
+Imports calviFen.DeclaracaoImportacao
 Imports Mivorio.Empresarial.IntegracaoDeskManager
 Imports Mivorio.Empresarial.IntegracaoApiPE
 Imports Mivorio.Empresarial.Design

@@ -5,7 +5,7 @@ Imports dalroLor.Variaveis
 Imports Mivorio.Empresarial.BD
 Imports Mivorio.Empresarial.IntegracaoTalroLix
 Imports Mivorio.Empresarial.IntegracaoApiPE.Models
-Imports nMivorio.DeclaracaoImportacao
+Imports calviFen.DeclaracaoImportacao
 Imports Microsoft.Web.WebView2.Core
 Imports Microsoft.Web.WebView2.WinForms
 Imports Newtonsoft.Json

@@ -8,7 +8,7 @@ Imports ADODB
 Imports System.Windows.Forms
 Imports System.IO
 Imports Mivorio.PequenasEmpresas.DocumentosEletronicos.Boleto
-Imports nMivorio.DeclaracaoImportacao
+Imports calviFen.DeclaracaoImportacao
 Imports Mivorio.Empresarial.Entities.DTO.EntradaDTO
 
 Partial Public Class frm_Email

@@ -6,7 +6,7 @@ Imports System.Net.Http
 Imports nMivorio.Feed
 Imports Mivorio.TalsaRo
 Imports Mivorio.Empresarial.Repositorio
-Imports nMivorio.IntegracaoContabil
+Imports calviFen.IntegracaoContabil
 Imports jalneMex
 Imports DirectShowLib
 

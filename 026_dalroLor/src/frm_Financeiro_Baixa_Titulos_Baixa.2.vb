@@ -23,7 +23,6 @@ Imports System.Windows.Forms
 Imports Mivorio.Empresarial.Design
 
 
-<Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa
     Inherits System.Windows.Forms.Form
 

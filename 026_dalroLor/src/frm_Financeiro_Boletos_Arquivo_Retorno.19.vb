@@ -399,18 +399,4 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
         End Try
     End Sub
 
-    ''' <summary>
-    ''' Returns the trimmed text only when every character is a digit 0-9 and throws FormatException
-    ''' when it is empty or has any other character, so only plain digits are spliced into the SQL
-    ''' below. No sign or decimal point is accepted, and leading zeros are kept: "000123" comes back
-    ''' as "000123" and SQL reads it as 123.
-    ''' </summary>
-    Private Function Numero_Sql(ByVal Valor As String) As String
-        Dim Numero As String = Trim(Valor)
-        If Numero = "" Then Throw New FormatException("Valor numérico inválido no arquivo retorno.")
-        For Each Caractere As Char In Numero
-            If Caractere < "0"c OrElse Caractere > "9"c Then Throw New FormatException("Valor numérico inválido no arquivo retorno: " & Numero)
-        Next
-        Return Numero
-    End Function
 End Class

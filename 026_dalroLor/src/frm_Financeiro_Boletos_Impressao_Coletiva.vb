@@ -1,5 +1,5 @@
-Imports nMivorio.DeclaracaoImportacao.ImportaCaoExportacao
-Imports nMivorio.DeclaracaoImportacao.CalculoImpostosTransacao
+Imports calviFen.DeclaracaoImportacao.ImportaCaoExportacao
+Imports calviFen.DeclaracaoImportacao.CalculoImpostosTransacao
 Imports nMivorio.SuporteOnline
 Imports dalroLor.BuscarPlanilha
 Imports dalroLor.Boletos

@@ -4,14 +4,6 @@ Imports Mivorio.Empresarial.Utilitarios
 Partial Public Class frm_Financeiro_Cheques_Emitidos_Movimentacao
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Holds the user's rights for this form and must be open before Controla_Botoes reads its
-    ''' fields.
-    ''' </summary>
-    Dim TbPermissoes As Recordset
-    Dim Vetor_Dados_Anterior() As String
-
-
 #Region "ROTINAS PRIVATE"
     Private Function Get_Permissao_User_OLD() As Byte
         'VERIFICA SE USUARIO TEM PERMISSAO DE ACESSO AO FORMULARIO

@@ -2,7 +2,6 @@ Imports ADODB
 Partial Public Class frm_Financeiro_Cheques_Emitidos_Movimentacao
     Inherits System.Windows.Forms.Form
 
-    Private TbSolicitacao_Total As Recordset
 
     Private Sub frm_Financeiro_Cheques_Emitidos_Movimentacao_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         Try

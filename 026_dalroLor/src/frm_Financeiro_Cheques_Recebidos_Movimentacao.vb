@@ -10,7 +10,7 @@ Imports Mivorio.Modulos.JSon.Funcoes
 Imports Mivorio.Modulos.JSon.modExportArquivos
 Imports Mivorio.Modulos.JSon.Estruturas.SP
 
-Imports nMivorio.IntegracaoContabil
+Imports calviFen.IntegracaoContabil
 Imports Mivorio.Empresarial.Design
 Imports Newtonsoft.Json
 

@@ -1,11 +1,6 @@
 Partial Public Class frm_Fracionamento_Saida
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' These decide the display masks in Formata_Campos.
-    ''' </summary>
-    Dim NumeroCasasDecimaisQuantidade,
-        NumeroCasasDecimaisValor As Integer
 
     Private Sub Gravar(ByVal Comando As Byte)
         Try

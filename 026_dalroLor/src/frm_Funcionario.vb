@@ -113,7 +113,6 @@ Partial Public Class frm_Funcionario
     ''' </summary>
     Private CEP As String
     Private Ds_UF As String
-    Private Vetor_Dados_Anterior() As String
     ''' <summary>
     ''' Assigning a new instance here moves every Handles-based handler to it and detaches them from
     ''' the previous one. Leaving it Nothing means department search events reach no handler in this

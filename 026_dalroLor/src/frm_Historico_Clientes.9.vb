@@ -1,5 +1,5 @@
 Imports System.ComponentModel
-Imports nMivorio.IntegracaoContabil.Mapeamento.Modelos
+Imports calviFen.IntegracaoContabil.Mapeamento.Modelos
 Imports Mivorio.Empresarial.UI.Dados
 Imports ADODB
 Imports Mivorio.Empresarial.BD

@@ -1,5 +1,5 @@
 Imports Ninject
-Imports nMivorio.Configuracoes
+Imports calviFen.Configuracoes
 Imports nMivorio.TabOrder
 Imports Mivorio.Empresarial.BD
 Imports Mivorio.Empresarial.DBO

@@ -5,9 +5,9 @@ Imports ADODB
 Imports AutoMapper
 Imports CrystalDecisions.CrystalReports.Engine
 Imports IntegradorTerceiroDocFiscal
-Imports nMivorio.DeclaracaoImportacao.Modelos
+Imports calviFen.DeclaracaoImportacao.Modelos
 Imports dalroLor.NFeDLL
-Imports nMivorio.IntegracaoContabil.Mapear
+Imports calviFen.IntegracaoContabil.Mapear
 Imports Newtonsoft.Json
 Imports Mivorio.Empresarial.BD.Tabelas
 Imports Mivorio.Empresarial.Entities

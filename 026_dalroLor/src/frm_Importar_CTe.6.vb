@@ -1,6 +1,6 @@
 Imports System.Text
 Imports ADODB
-Imports nMivorio.IntegracaoContabil
+Imports calviFen.IntegracaoContabil
 Imports Mivorio.Empresarial.Design
 Imports Mivorio.Empresarial.Entities.Cte.CTeImpostos
 Imports Mivorio.Empresarial.Repositorio.Materiais

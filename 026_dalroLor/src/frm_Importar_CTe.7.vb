@@ -1,7 +1,7 @@
 Imports ADODB
 
 Imports Microsoft.VisualBasic.FileIO
-Imports nMivorio.IntegracaoContabil
+Imports calviFen.IntegracaoContabil
 
 Partial Public Class frm_Importar_CTe
     Inherits System.Windows.Forms.Form

@@ -5,7 +5,7 @@ Imports Mivorio.Empresarial.Utilitarios
 Imports System.ComponentModel
 Imports nMivorio.Feed
 Imports Mivorio.FormBase
-Imports nMivorio.DeclaracaoImportacao
+Imports calviFen.DeclaracaoImportacao
 Imports Mivorio.Empresarial.Repositorio
 Imports Mivorio.Empresarial.BD
 Imports Mivorio.Empresarial.Negocios

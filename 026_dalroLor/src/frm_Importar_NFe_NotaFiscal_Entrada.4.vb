@@ -9,7 +9,7 @@ Imports Mivorio.MercosMobile.Enumeradores
 Imports Mivorio.Empresarial
 Imports Mivorio.Empresarial.Negocios
 Imports Mivorio.Empresarial.Negocios.Compras
-Imports nMivorio.IntegracaoContabil
+Imports calviFen.IntegracaoContabil
 Imports System.Linq
 Imports Mivorio.Empresarial.BD
 Imports Mivorio.Empresarial.IntegracaoBigData

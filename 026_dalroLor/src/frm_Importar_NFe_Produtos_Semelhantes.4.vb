@@ -2,7 +2,7 @@ Imports Mivorio.Empresarial
 Imports Mivorio.Empresarial.Entities
 Imports System.Text
 Imports System.Threading
-Imports nMivorio.DeclaracaoImportacao.Entities
+Imports calviFen.DeclaracaoImportacao.Entities
 
 Partial Public Class frm_Importar_NFe_Produtos_Semelhantes
     Inherits System.Windows.Forms.Form

@@ -1,6 +1,6 @@
 Imports System.Text
-Imports nMivorio.DeclaracaoImportacao.Entities
-Imports nMivorio.IntegracaoContabil.Entities
+Imports calviFen.DeclaracaoImportacao.Entities
+Imports calviFen.IntegracaoContabil.Entities
 
 Partial Public Class frm_Importar_NFe_Produtos_Semelhantes
     Inherits System.Windows.Forms.Form

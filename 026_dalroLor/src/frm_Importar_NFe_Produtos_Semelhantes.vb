@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
 Imports linq2db
-Imports nMivorio.DeclaracaoImportacao.Entities
+Imports calviFen.DeclaracaoImportacao.Entities
 Imports Mivorio.Empresarial.BD
 Imports Mivorio.Empresarial.DBO
 Imports Mivorio.Empresarial.Entities

@@ -24,11 +24,6 @@ Partial Public Class frm_Materiais_Almoxarifado_Transferencias
 
 #Region "Variaveis Publicas"
 
-    Dim TbTransferencia,
-        TbTransferenciaItens,
-        TbTransferencia_Total,
-        TbPermissoes As ADODB.Recordset
-
     Dim Linha_Atual As Integer
 
 

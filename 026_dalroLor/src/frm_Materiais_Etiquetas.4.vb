@@ -511,7 +511,7 @@ Partial Public Class frm_Materiais_Etiquetas
 
             Call Habilita_Campo(1, Me)
             ' Desabilita o Tabstop dos MadesTextbox
-            Dim Controles = nMivorio.Configuracoes.Configuracao.Obter_Controles(Of Control)(Me)
+            Dim Controles = calviFen.Configuracoes.Configuracao.Obter_Controles(Of Control)(Me)
             Dim Lista = From Campo In Controles
                         Where TypeName(Campo) = "Button" And
                               TypeName(Campo) = "LinkLabel" And

@@ -1,7 +1,7 @@
 Imports System.ComponentModel
 Imports System.Runtime.InteropServices.ComTypes
 Imports ADODB
-Imports nMivorio.IntegracaoContabil.Enums
+Imports calviFen.IntegracaoContabil.Enums
 Imports Ninject
 Imports nMivorio.Utils.Extensions
 Imports jalneMex.Arquivos.SpedContabil

@@ -8,7 +8,6 @@ Imports Mivorio.Empresarial.DBO
 Partial Public Class frm_NotaFiscal_Entrada
     Inherits System.Windows.Forms.Form
 
-    Private _listaMarkup As List(Of String)
     Public Property ListaMarkup() As List(Of String)
         Get
             Return _listaMarkup

@@ -977,7 +977,7 @@ Public Class frm_NotaFiscal_Entrada_Documento_Arrecadacao
     Private Sub txt_VlDocumento_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_VlDocumento.LostFocus
         Call SemFocus(Me, txt_VlDocumento, 1)
     End Sub
-    Private Sub txt_VlDocumento_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles txt_VlDocumento.Validating
+    Private Sub txt_VlDocumento_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_VlDocumento.Validating
         Try
 
             ' If the text has not changed since focus arrived, there is nothing to revalidate.
@@ -1004,7 +1004,7 @@ Public Class frm_NotaFiscal_Entrada_Documento_Arrecadacao
     Private Sub txt_DtVencimento_LostFocus(sender As Object, e As EventArgs) Handles txt_DtVencimento.LostFocus
         Call SemFocus(Me, txt_DtVencimento, 1)
     End Sub
-    Private Sub txt_DtVencimento_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles txt_DtVencimento.Validating
+    Private Sub txt_DtVencimento_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_DtVencimento.Validating
         Try
             If txt_DtVencimento.Text = txt_DescCampo Then Exit Sub
 
@@ -1030,7 +1030,7 @@ Public Class frm_NotaFiscal_Entrada_Documento_Arrecadacao
     Private Sub txt_DtPagamento_LostFocus(sender As Object, e As EventArgs) Handles txt_DtPagamento.LostFocus
         Call SemFocus(Me, txt_DtPagamento, 1)
     End Sub
-    Private Sub txt_DtPagamento_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles txt_DtPagamento.Validating
+    Private Sub txt_DtPagamento_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_DtPagamento.Validating
         Try
             If txt_DtPagamento.Text = txt_DescCampo Then Exit Sub
 
@@ -1159,7 +1159,7 @@ Public Class frm_NotaFiscal_Entrada_Documento_Arrecadacao
             Trata_Erros(Ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub txt_ObsSped_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles txt_OBSSped.Validating
+    Private Sub txt_ObsSped_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_OBSSped.Validating
         Try
 
             ' A blank code is flagged before the unchanged-text check, so it is flagged even if it
@@ -1246,7 +1246,7 @@ Public Class frm_NotaFiscal_Entrada_Documento_Arrecadacao
     Private Sub txt_Estado_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Estado.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
-    Private Sub txt_Estado_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles txt_Estado.Validating
+    Private Sub txt_Estado_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Estado.Validating
         Try
             If txt_Estado.Text = "" Then
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_Estado, "Código do Estado/UF é Obrigatório.", ErrorIconAlignment.MiddleLeft)

@@ -10,11 +10,6 @@ Imports Mivorio.FormBase
 Partial Public Class frm_NotaFiscal_Entrada_Imposto_Retido
     Inherits System.Windows.Forms.Form
 
-    Dim Numero_Casas_Decimais_Vl_Unitario As Int32
-    ''' <summary>
-    ''' Lot control is kept as 1 or 0, not as a Boolean.
-    ''' </summary>
-    Dim Usa_Controle_por_Lote As Byte
 
     ''' <summary>
     ''' Loads the quantity and unit-price decimal counts for the branch typed on

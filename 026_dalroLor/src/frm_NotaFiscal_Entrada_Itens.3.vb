@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
-Imports nMivorio.IntegracaoContabil.Options
-Imports nMivorio.IntegracaoContabil.Repositorios
+Imports calviFen.IntegracaoContabil.Options
+Imports calviFen.IntegracaoContabil.Repositorios
 Imports Mivorio.Empresarial.BD
 Imports Mivorio.Empresarial.Entities
 Imports Mivorio.Empresarial.Repositorio.Services

@@ -1,4 +1,4 @@
-Imports nMivorio.IntegracaoContabil.Repositorio
+Imports calviFen.IntegracaoContabil.Repositorio
 Imports Mivorio.Empresarial.Bibliotecas.Arquivo
 Imports Mivorio.Empresarial.BD.Tabelas
 Imports Mivorio.Empresarial.Bibliotecas
@@ -13,7 +13,7 @@ Imports Mivorio.Empresarial.Repositorio
 Imports Mivorio.Empresarial.Entities.Faturamento.Adaptadores
 Imports ADODB
 Imports Mivorio.Empresarial.Entities.Faturamento.ValueObjects
-Imports nMivorio.IntegracaoContabil.Entities
+Imports calviFen.IntegracaoContabil.Entities
 Imports System.Numerics
 Imports Mivorio.Empresarial.Entities.Faturamento.AdaptadoresContabil
 Imports Mivorio.DeclaracaoImportacao

@@ -32,7 +32,7 @@ Imports Mivorio.Empresarial.Entities.Administrativo.Cliente
 Imports Mivorio.Empresarial.Resources
 Imports Mivorio.Empresarial.Entities.Integracao.ConfiguracaoIntegracao
 Imports Mivorio.Empresarial.Entities.Faturamento
-Imports nMivorio.IntegracaoContabil.Entities.ModuloImportar
+Imports calviFen.IntegracaoContabil.Entities.ModuloImportar
 Imports Mivorio.Empresarial.Entities
 Imports Mivorio.Empresarial.IntegracaoNps
 Imports Mivorio.Empresarial.Entities.Integracao.EDoc

@@ -116,27 +116,11 @@ Partial Public Class frm_Notas_Faturamento_Itens
     ''' Every name in this list is Boolean because of the one trailing As clause. All of them start
     ''' False, so an option that is never read from settings behaves as switched off.
     ''' </summary>
-    Dim X_Verifica_Configuracao,
-        AcaoLocalizar,
+    Dim AcaoLocalizar,
         X_Permite_Desconto_Item,
-        X_Unidade_Inteira,
         X_Permite_Desconto_Item_Promocao,
-        X_Desconto_Quantidade,
-        X_Permite_Alterar_Vendedor,
-        X_Exibir_Dados_Estoque,
-        X_Permitir_Usuario_Almoxarifado,
-        X_Produto_Promocao,
-        X_Preco_Venda_Custo_Medio,
         X_Comissao_NF,
-        X_Cod_Identificacao_OBS,
-        X_Nome_Venda_Produto,
-        X_Permitir_Desconto_Condicao_Especial_Superior_Usuario,
-        X_Editou,
-        X_Altera_ICMS,
-        X_Altera_CME,
-        X_Altera_Valor_Faturamento,
-        X_Simples_Remessa_Entrega_Futura,
-        X_Gerar_Observacao_Regra_Automatico As Boolean
+        X_Simples_Remessa_Entrega_Futura As Boolean
     ''' <summary>
     ''' These flags are Byte, not Boolean, so they can hold 0 to 255 and start at 0. Assigning a
     ''' value outside that range, or a negative one, throws OverflowException.

@@ -15,7 +15,7 @@ Imports Mivorio.Empresarial.Repositorio
 Imports Mivorio.Empresarial.Entities.Financeiro
 Imports Mivorio.Empresarial.Repositorio.Financeiro
 Imports Mivorio.Empresarial.Bibliotecas
-Imports nMivorio.DeclaracaoImportacao
+Imports calviFen.DeclaracaoImportacao
 Imports Mivorio.Empresarial.Negocios.Excecoes
 Imports System.Media
 Imports Mivorio.Empresarial.TalsaRo
@@ -38,7 +38,7 @@ Imports Mivorio.Empresarial.IntegracaoApiPE
 Imports System.Net.Http
 Imports System.Net.Http.Headers
 Imports Newtonsoft.Json
-Imports nMivorio.IntegracaoContabil
+Imports calviFen.IntegracaoContabil
 Imports nMivorio.ServicosBancarios.Entities.Requests
 Imports nMivorio.ServicosBancarios
 Imports Mivorio.SuporteOnline

@@ -15,7 +15,7 @@ Imports Mivorio.Empresarial.Repositorio
 Imports Mivorio.Empresarial.Negocios
 Imports Mivorio.Empresarial.IntegracaoNps
 Imports Mivorio.Bibliotecas
-Imports nMivorio.IntegracaoContabil
+Imports calviFen.IntegracaoContabil
 Partial Public Class frm_Notas_Faturamento_NFSe
     Inherits System.Windows.Forms.Form
 #Region "Procedimentos Principais"

@@ -16,8 +16,8 @@ Imports Mivorio.Empresarial.UI
 Imports Mivorio.Empresarial.UI.WinForms
 Imports Mivorio.Empresarial.Utilitarios
 Imports Mivorio.MercosMobile.Entidades
-Imports nMivorio.DeclaracaoImportacao.BancoDados
-Imports nMivorio.DeclaracaoImportacao.Entidades
+Imports calviFen.DeclaracaoImportacao.BancoDados
+Imports calviFen.DeclaracaoImportacao.Entidades
 Imports Mivorio.Empresarial.Negocios.Negocios.PreFatura
 Imports Mivorio.PequenasEmpresas.DocumentosEletronicos
 Imports Mivorio.Empresarial.Entities.Faturamento.Enumeradores

@@ -21,8 +21,8 @@ Imports Mivorio.ViaCep.Models
 Imports Mivorio.Empresarial.Utilitarios
 Imports System.Data.Linq
 Imports LinqToDB
-Imports nMivorio.DeclaracaoImportacao.Models
-Imports nMivorio.DeclaracaoImportacao.Services
+Imports calviFen.DeclaracaoImportacao.Models
+Imports calviFen.DeclaracaoImportacao.Services
 Imports Mivorio.Empresarial.Utilitarios.Repositorios
 Imports ADODB
 Imports System.Windows.Forms.VisualStyles.VisualStyleElement

@@ -6,18 +6,10 @@ Partial Public Class frm_Orcamentos_Gerar_Dados_Automaticos
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Settings read once in Load and Shown and used while the chain of documents is generated.
-    ''' </summary>
-    Private Bs_Pesquisa As BindingSource, Lista_Dados As List(Of Dados_Automaticos),
-           X_OBS_Carteira_NF As Boolean, X_OBS_FrPagto_NF As Boolean, X_OBS_Vendedor_NF As Boolean, X_Conferencia As Boolean, Cod_Almoxarifado_Padrao As String, X_Atualizar_Orcamento_Vencido As Boolean, Ds_Especie_NFE As String, Ds_Marca_NFE As String, X_Deduzir_Desconto_Financeiro As Boolean,
-           X_Regra_OBS_Gerar_NF As Boolean, X_Gerar_MSG_Simples_Nacional_Automatico As Boolean, X_Validar_Melhor_Forma_Pagamento As Boolean, X_Validar_Melhor_Forma_Pagamento_Outras_NF As Boolean,
-           Nr_Tributacao As Integer, Nr_Base_Simples_Nacional As String, Pr_Credito_Simples_Nacional As String, X_Revalidar_Frete_Outros_Origem As Boolean, X_Valida_Estoque As Boolean
-    ''' <summary>
     ''' References to the calling screen's controls, shared rather than copied, so values read
     ''' through them reflect that screen.
     ''' </summary>
-    Private lbl_Cod, txt_Transportador, txt_Carteira, txt_FrPagto, txt_Vendedor, txt_Cliente, txt_Vendedor_Indicador_Venda, txt_Obra, txt_VlOutras, txt_VlFrete, txt_Frete, txt_DtEmissao,
-            txt_OBS, txt_VlDesconto, txt_DtVencimento, lbl_Transportador, lbl_Carteira, lbl_FrPagto, lbl_Vendedor, lbl_Cliente, ed_Status, ed_VlTotalNF As Control
+    Private lbl_Cod As Control
 
     Private Sub Carrega_Imagens()
         Try

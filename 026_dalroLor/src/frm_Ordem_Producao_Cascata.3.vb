@@ -12,8 +12,6 @@ Imports Mivorio.Empresarial.Utilitarios
 Partial Public Class frm_Ordem_Producao_Cascata
     Inherits System.Windows.Forms.Form
 
-    Public Property OrdemProducao As OrdemProducao
-
     Private Sub Carrega_Imagens()
         Try
             bar_Menu.ImageList = frm_Principal.img_Menus

@@ -4,7 +4,7 @@ Imports Mivorio.Empresarial.Negocios.Faturamento
 Imports Mivorio.Empresarial.Entities
 Imports Mivorio.Empresarial.DBO
 Imports Mivorio.Empresarial.Entities.Enumeradores
-Imports nMivorio.DeclaracaoImportacao.Modelos.Servicos
+Imports calviFen.DeclaracaoImportacao.Modelos.Servicos
 
 Partial Public Class frm_Ordem_Servico_Agrupamento
     Inherits System.Windows.Forms.Form

@@ -4,7 +4,7 @@ Imports Mivorio.PequenasEmpresas.DocumentosEletronicos
 Imports Mivorio.Empresarial.Negocios.Tabelas
 Imports Mivorio.Empresarial.Negocios.Tabelas.Faturamento
 Imports System.Reflection
-Imports nMivorio.IntegracaoContabil
+Imports calviFen.IntegracaoContabil
 Imports System.Data.SqlClient
 Imports ADODB
 

@@ -12,7 +12,7 @@ Imports Mivorio.Empresarial.IntegracaoTalroLix
 Imports Mivorio.Empresarial.TalsaRo
 Imports nMivorio.Feed
 Imports nMivorio.ServicosBancarios
-Imports nMivorio.DeclaracaoImportacao
+Imports calviFen.DeclaracaoImportacao
 
 
 Partial Public Class frm_Ordem_Servico_Simplificado

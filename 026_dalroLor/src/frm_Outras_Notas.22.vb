@@ -17,7 +17,7 @@ Imports Mivorio.PequenasEmpresas.DocumentosEletronicos
 Imports Mivorio.SuporteOnline
 Imports Mivorio.Empresarial.Entities.Faturamento.OutrasNotas.Inutilizacao
 Imports Mivorio.Empresarial.Repositorio.Faturamento.OutrasNotas.Inutilizacao
-Imports nMivorio.DeclaracaoImportacao.Interop.Classes
+Imports calviFen.DeclaracaoImportacao.Interop.Classes
 Imports Mivorio.Empresarial.IntegracaoDUIMP
 
 Partial Public Class frm_Outras_Notas

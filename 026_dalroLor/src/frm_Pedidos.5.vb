@@ -4,7 +4,7 @@ Imports System.Text
 Imports ADODB
 Imports AutoMapper
 Imports Newtonsoft.Json
-Imports nMivorio.DeclaracaoImportacao.Negocios
+Imports calviFen.DeclaracaoImportacao.Negocios
 Imports nMivorio.Feed.Src.Estaticos
 Imports nMivorio.ServicosBancarios.Negocios.Servicos.Interfaces
 Imports nMivorio.TabOrder

@@ -65,7 +65,6 @@ Partial Public Class frm_Pedidos
     ''' </summary>
     Private Vl_Pre_Emprego As String
     Private _configuracaoPedido As ConfiguracaoPedido
-    Private Al_COFINS As String
     ''' <summary>
     ''' A single As clause applies to every name in the list, so all three are Boolean. Being
     ''' Public, they can be set by other classes before or after the form loads. Each starts as

@@ -6,7 +6,7 @@ Imports Mivorio.Empresarial.BD
 Imports Mivorio.Empresarial.Bibliotecas.DateBox
 Imports System.Reflection
 Imports Mivorio.Empresarial.Entities
-Imports nMivorio.IntegracaoContabil
+Imports calviFen.IntegracaoContabil
 Imports Mivorio.Empresarial.Servico.RegrasImpostoServico
 Imports Mivorio.Empresarial.Servico
 Imports Mivorio.Empresarial.Enumerador

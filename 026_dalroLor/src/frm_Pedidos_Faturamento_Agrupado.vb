@@ -21,11 +21,11 @@ Imports Mivorio.Empresarial.Negocios.WMS
 Imports Mivorio.Empresarial.Repositorio.Faturamentos
 Imports Mivorio.Empresarial.Utilitarios
 Imports Mivorio.FormBase
-Imports nMivorio.DeclaracaoImportacao
+Imports calviFen.DeclaracaoImportacao
 Imports Mivorio.Empresarial.Negocios.MivorioNotaFiscal
 Imports Mivorio.Empresarial.TalsaRo
 Imports System.Net.WebRequestMethods
-Imports nMivorio.IntegracaoContabil
+Imports calviFen.IntegracaoContabil
 Imports Mivorio.Empresarial.IntegracaoDUIMP
 Imports Mivorio.Empresarial.IntegracaoNfseNotaFacil
 

@@ -9,6 +9,7 @@ Partial Public Class frm_PesqPadrao
     Friend WithEvents CD_CODIGO As System.Windows.Forms.DataGridViewTextBoxColumn
 
     Public Delegate Sub SelecionarConcluidoEventHandler(params As Dictionary(Of String, String))
+    Public Event SelecionarConcluido As SelecionarConcluidoEventHandler
 
     Private Sub dgv_Pesquisa_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs)
         ' Header cells report -1 indexes, so the guard skips them; only edits to the

@@ -3,6 +3,7 @@ Imports System.Reflection
 Partial Public Class frm_PesqPedidos
     Inherits System.Windows.Forms.Form
 
+    Public Delegate Sub eventPedidoEventHandler(ByVal cod As String, ByVal desc As String)
     Public Event eventPedido As eventPedidoEventHandler
 
     ''' <summary>

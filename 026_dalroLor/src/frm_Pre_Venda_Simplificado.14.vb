@@ -8,12 +8,12 @@ Imports Mivorio.Empresarial.Bibliotecas
 Imports Mivorio.Empresarial.Entities
 Imports __Entidades = Mivorio.Empresarial.Entities.Comum_2
 Imports _Enums = Mivorio.Empresarial.Entities.Enums
-Imports nMivorio.IntegracaoContabil.Core.Entidades
+Imports calviFen.IntegracaoContabil.Core.Entidades
 Imports nMivorio.Bibliotecas.Utilitarios
 Imports Mivorio.Empresarial.IntegracaoDeskManager
 Imports nMivorio.ServicosBancarios
 Imports nMivorio.ServicosBancarios.Remessa
-Imports nMivorio.DeclaracaoImportacao
+Imports calviFen.DeclaracaoImportacao
 Imports dalroLor_DDA
 Imports jalneMex
 Imports Mivorio.Empresarial.IntegracaoTalroLix

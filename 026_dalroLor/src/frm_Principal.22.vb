@@ -4,7 +4,7 @@ Imports Mivorio.Empresarial.BD
 Imports Mivorio.Empresarial.Bibliotecas
 Imports Mivorio.Empresarial.Entities
 Imports Mivorio.Empresarial.Negocios
-Imports nMivorio.DeclaracaoImportacao
+Imports calviFen.DeclaracaoImportacao
 Imports Mivorio
 Imports System.Data.SqlClient
 Imports Mivorio.Empresarial

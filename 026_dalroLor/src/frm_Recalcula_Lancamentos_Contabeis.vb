@@ -2,7 +2,7 @@ Imports ADODB
 Imports System
 Imports System.ComponentModel
 Imports System.Windows.Forms
-Imports nMivorio.IntegracaoContabil.Contabilidade
+Imports calviFen.IntegracaoContabil.Contabilidade
 Imports Mivorio.Empresarial.DBO
 
 ''' <summary>

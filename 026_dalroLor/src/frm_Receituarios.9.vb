@@ -9,7 +9,6 @@ Imports Mivorio.Empresarial.Dominio.Entidades
 Partial Public Class frm_Receituarios
     Inherits System.Windows.Forms.Form
 
-    Dim Nr_Cultura As Long
     Private Function MontarQueryVerificarAgrotoxicoOutrasNotas(codigoLancamento As String) As StringBuilder
         Dim sql As New StringBuilder
 

@@ -127,21 +127,4 @@ Partial Public Class frm_Rel_Compras
         End Try
     End Sub
 
-    ''' <summary>
-    ''' Turns a ";"-separated list into OR'd equality tests, e.g. "1; 5" gives "CD_EMPRESA = 1 OR
-    ''' CD_EMPRESA = 5". Every part must parse as a whole number, so an empty part such as a
-    ''' trailing ";" raises FormatException, which lands in the Catch of Cotacao.
-    ''' </summary>
-    Private Function Filtro_Codigos(ByVal Campo As String, ByVal Valores As String) As String
-        Dim Partes As New System.Collections.Generic.List(Of String)
-        For Each Item As String In Valores.Split(";"c)
-            Dim Codigo As Long
-            If Not Long.TryParse(Item.Trim(), System.Globalization.NumberStyles.Integer, System.Globalization.CultureInfo.InvariantCulture, Codigo) Then
-                Throw New FormatException("Código inválido no filtro " & Campo & ": " & Item)
-            End If
-            Partes.Add(Campo & " = " & Codigo.ToString(System.Globalization.CultureInfo.InvariantCulture))
-        Next
-        Return String.Join(" OR ", Partes.ToArray())
-    End Function
-
 End Class

@@ -152,26 +152,6 @@ Partial Public Class frm_Rel_Compras
         End Try
     End Sub
 
-    ''' <summary>
-    ''' Turns "1; 5" into "(CD_EMPRESA = 1 OR CD_EMPRESA = 5)" for Ds_Campo CD_EMPRESA. Each piece
-    ''' must parse as a Long, so a stray letter or an empty piece from a trailing or doubled
-    ''' semicolon throws FormatException. The caller's Catch then reports it. The invariant culture
-    ''' keeps the digits free of group separators.
-    ''' </summary>
-    Private Function Filtro_Codigos(ByVal Ds_Campo As String, ByVal Ds_Valores As String) As String
-        Dim Ds_Partes As New System.Collections.Generic.List(Of String)
-
-        For Each Ds_Valor As String In Ds_Valores.Split(";"c)
-            Dim Nr_Valor As Long
-            If Not Long.TryParse(Trim(Ds_Valor), Nr_Valor) Then
-                Throw New FormatException("Código inválido no filtro " & Ds_Campo & ": " & Ds_Valor)
-            End If
-            Ds_Partes.Add(Ds_Campo & " = " & Nr_Valor.ToString(System.Globalization.CultureInfo.InvariantCulture))
-        Next
-
-        Return "(" & String.Join(" OR ", Ds_Partes) & ")"
-    End Function
-
     Private Sub frm_Rel_Compras_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         Try
             ' Only the unshifted key acts.

@@ -3,7 +3,6 @@ Imports System.Text
 Imports System.Text.RegularExpressions
 Imports ADODB
 
-Imports nMivorio = dalroLor
 Imports Mivorio.Empresarial.BD
 Imports Mivorio.Empresarial.Negocios
 Imports Mivorio.Empresarial.Utilitarios
@@ -1092,24 +1091,5 @@ Gera_Relatorio:
         End Try
 
     End Sub
-
-    ''' <summary>
-    ''' Turns a semicolon-separated list of codes into OR-joined equality tests on one column. Each
-    ''' piece is parsed as a Long with the invariant culture and written back from the parsed
-    ''' number, so the SQL text receives only the digits and an optional sign of that value.
-    ''' Example: ("CD_EMPRESA", "1; 02") gives "CD_EMPRESA = 1 OR CD_EMPRESA = 2", because
-    ''' NumberStyles.Integer accepts surrounding spaces and a leading sign, and leading zeros
-    ''' disappear. An empty piece, such as one left by a trailing ";", or a non-numeric piece throws
-    ''' FormatException. A value beyond the Long range throws OverflowException. Inside
-    ''' Contratos_Gestao both end in its Catch block. Callers wrap the result in parentheses because
-    ''' it chains ORs inside a filter joined by AND.
-    ''' </summary>
-    Private Shared Function Filtro_Codigos(ByVal campo As String, ByVal valores As String) As String
-        Dim condicoes As New System.Collections.Generic.List(Of String)
-        For Each valor As String In valores.Split(";"c)
-            condicoes.Add(campo & " = " & Long.Parse(valor, System.Globalization.NumberStyles.Integer, System.Globalization.CultureInfo.InvariantCulture).ToString(System.Globalization.CultureInfo.InvariantCulture))
-        Next
-        Return String.Join(" OR ", condicoes)
-    End Function
 
 End Class

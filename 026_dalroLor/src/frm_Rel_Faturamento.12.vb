@@ -400,20 +400,4 @@ Partial Public Class frm_Rel_Faturamento
         End Try
     End Sub
 
-    Private Function Lista_Codigos(ByVal Ds_Valores As String, ByVal Ds_Coluna As String) As String
-        Dim Ds_Partes As String() = Ds_Valores.Split(";"c)
-
-        For i As Integer = 0 To Ds_Partes.Length - 1
-            Dim Vl_Codigo As Decimal
-
-            If Not Decimal.TryParse(Ds_Partes(i).Trim(), NumberStyles.AllowLeadingSign Or NumberStyles.AllowDecimalPoint, CultureInfo.InvariantCulture, Vl_Codigo) Then
-                Throw New FormatException("Código inválido no filtro " & Ds_Coluna & ": " & Ds_Partes(i))
-            End If
-
-            Ds_Partes(i) = Vl_Codigo.ToString(CultureInfo.InvariantCulture)
-        Next
-
-        Return String.Join(" OR " & Ds_Coluna & " = ", Ds_Partes)
-    End Function
-
 End Class

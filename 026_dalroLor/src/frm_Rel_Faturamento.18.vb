@@ -259,28 +259,4 @@ Partial Public Class frm_Rel_Faturamento
         End Try
     End Sub
 
-    ''' <summary>
-    ''' Turns a list of codes separated by ";" into one OR group for Ds_Campo. For example,
-    ''' ("CD_VENDEDOR", "3; 7") gives "(CD_VENDEDOR = 3 OR CD_VENDEDOR = 7)". Every part must be a
-    ''' number, or an ArgumentException is thrown.
-    ''' </summary>
-    Private Function Filtro_Codigos(ByVal Ds_Campo As String, ByVal Ds_Codigos As String) As String
-        Dim Ds_Partes() As String = Ds_Codigos.Split(";"c)
-        Dim Vl_Codigo As Decimal
-
-        For I As Integer = 0 To Ds_Partes.Length - 1
-            Ds_Partes(I) = Ds_Partes(I).Trim()
-            ' Only an optional sign and a "." decimal point are allowed, read in the invariant
-            ' culture. So "1.5" passes, while "1,5", "1e3" and an empty part fail. A trailing
-            ' separator, as in "3;", leaves an empty last part and rejects the whole filter.
-            If Not Decimal.TryParse(Ds_Partes(I), System.Globalization.NumberStyles.AllowLeadingSign Or System.Globalization.NumberStyles.AllowDecimalPoint, System.Globalization.CultureInfo.InvariantCulture, Vl_Codigo) Then
-                Throw New ArgumentException("Código inválido no filtro " & Ds_Campo & ": " & Ds_Partes(I))
-            End If
-        Next
-
-        ' The parentheses keep the OR group together when it is joined to the rest of the filter
-        ' with AND. Without them, "A AND X = 1 OR X = 2" would return every row with X = 2.
-        Return "(" & Ds_Campo & " = " & String.Join(" OR " & Ds_Campo & " = ", Ds_Partes) & ")"
-    End Function
-
 End Class

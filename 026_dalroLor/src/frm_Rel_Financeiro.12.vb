@@ -203,19 +203,6 @@ Partial Public Class frm_Rel_Financeiro
     End Sub
 
     'Aceita apenas códigos numéricos separados por ";"
-    Private Function Valida_Codigos(ByVal Codigos As String) As String
-        Dim Valor As Long
-
-        For Each Codigo As String In Split(Codigos, ";")
-            ' The parse uses the invariant culture and allows a leading sign. Surrounding spaces
-            ' are trimmed only for this check.
-            If Not Long.TryParse(Trim(Codigo), NumberStyles.AllowLeadingSign, CultureInfo.InvariantCulture, Valor) Then
-                Throw New ArgumentException("Código inválido no filtro: " & Codigo)
-            End If
-        Next
-
-        Return Codigos
-    End Function
 #End Region
 
 End Class

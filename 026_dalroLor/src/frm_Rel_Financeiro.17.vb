@@ -193,31 +193,6 @@ Partial Public Class frm_Rel_Financeiro
     End Sub
 
     ''' <summary>
-    ''' Turns a list typed in a filter box into a comma list for a SQL IN. Both ';' and ',' separate
-    ''' entries, empty entries are skipped, and each entry must parse as a Long. Example: " 3;
-    ''' 12,,007 " gives "3,12,7".
-    ''' </summary>
-    Private Function ListaCodigos(valor As String) As String
-
-        Dim codigos As New List(Of String)
-
-        For Each item As String In valor.Split(New Char() {";"c, ","c}, StringSplitOptions.RemoveEmptyEntries)
-            Dim codigo As Long
-            If Not Long.TryParse(item.Trim(), NumberStyles.Integer, CultureInfo.InvariantCulture, codigo) Then
-                ' Caught in Contas_APagar_Posicao and shown through Trata_Erros. The filters are
-                ' built before the delete, so the temporary table is left as it was.
-                Throw New FormatException("Código inválido: " & item.Trim())
-            End If
-            ' Only the reparsed number goes into the SQL, never the typed text, so only digits and
-            ' a sign can reach the query.
-            codigos.Add(codigo.ToString(CultureInfo.InvariantCulture))
-        Next
-
-        Return String.Join(",", codigos)
-
-    End Function
-
-    ''' <summary>
     ''' Builds the SELECT that fills the payables position table. Its columns go in by position, so
     ''' their order must match the INSERT column list in Contas_APagar_Posicao.
     ''' </summary>

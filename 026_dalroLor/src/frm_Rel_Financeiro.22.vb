@@ -15,7 +15,7 @@ Imports jalneMex
 Imports Mivorio.Empresarial.TalsaRo.Bibliotecas.Entities
 Imports Mivorio.Empresarial.TalsaRo
 Imports Mivorio.Empresarial.TalsaRo.Bibliotecas
-Imports nMivorio.IntegracaoContabil
+Imports calviFen.IntegracaoContabil
 Imports Mivorio.Empresarial.TalsaRo.Bibliotecas.Impressoes.Repositorio
 Imports Mivorio.Empresarial.UI.Classes
 Imports Mivorio.Empresarial.Design.ViewModels

@@ -394,18 +394,5 @@ Partial Public Class frm_Rel_Financeiro
         End Try
     End Sub
 
-    ''' <summary>
-    ''' Empty or blank text counts as valid, meaning no filter. Otherwise every ";"-separated item
-    ''' must parse as Long, so a trailing ";" or a letter fails.
-    ''' </summary>
-    Private Function Lista_Codigos_Valida(ByVal sLista As String) As Boolean
-        If Trim(sLista) = "" Then Return True
-        Dim nCodigo As Long
-        For Each sItem As String In sLista.Split(";"c)
-            If Not Long.TryParse(sItem, nCodigo) Then Return False
-        Next
-        Return True
-    End Function
-
 
 End Class

@@ -38,12 +38,12 @@ Partial Public Class frm_Rel_Financeiro
 
             ' Codes are parsed before any temporary table is cleared. A bad code therefore aborts
             ' the run and leaves this user's previous rows untouched.
-            Dim lEmpresas As String = ListaCodigos(ed_Empresa.Text)
-            Dim lFiliais As String = ListaCodigos(ed_Filial.Text)
-            Dim lEntidades As String = ListaCodigos(txt_Entidade.Text)
-            Dim lCarteiras As String = ListaCodigos(txt_Carteira.Text)
-            Dim lCarteirasParcela As String = ListaCodigos(txt_Carteira_Parcela.Text)
-            Dim lContasCorrentes As String = ListaCodigos(txt_Conta_Corrente.Text)
+            Dim lEmpresas As String = ListaCodigosSeparados(ed_Empresa.Text)
+            Dim lFiliais As String = ListaCodigosSeparados(ed_Filial.Text)
+            Dim lEntidades As String = ListaCodigosSeparados(txt_Entidade.Text)
+            Dim lCarteiras As String = ListaCodigosSeparados(txt_Carteira.Text)
+            Dim lCarteirasParcela As String = ListaCodigosSeparados(txt_Carteira_Parcela.Text)
+            Dim lContasCorrentes As String = ListaCodigosSeparados(txt_Conta_Corrente.Text)
 
             frm_Principal.st_Status.Text = "Aguarde... Limpando Tabelas Temporárias."
             Application.DoEvents()
@@ -294,7 +294,7 @@ Partial Public Class frm_Rel_Financeiro
     ''' is not a whole number throws FormatException, and that includes the empty part in "1;;2" or
     ''' after a trailing ";". The caller's Catch reports it.
     ''' </summary>
-    Private Function ListaCodigos(ByVal texto As String) As String
+    Private Function ListaCodigosSeparados(ByVal texto As String) As String
         If texto Is Nothing OrElse Trim(texto) = "" Then Return String.Empty
         Dim codigos As New System.Collections.Generic.List(Of String)
         For Each parte As String In texto.Split(";"c)

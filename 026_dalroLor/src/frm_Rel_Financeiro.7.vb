@@ -39,14 +39,14 @@ Partial Public Class frm_Rel_Financeiro
                 Dim Filtro1 As String = ""
 
                 If Trim(Me.txt_Conta_Corrente.Text) <> "" Then
-                    Filtro1 &= Monta_Filtro_Codigos("CD_CONTA_CORRENTE_ENTRADA", Me.txt_Conta_Corrente.Text)
+                    Filtro1 &= Monta_Filtro_Codigos_And("CD_CONTA_CORRENTE_ENTRADA", Me.txt_Conta_Corrente.Text)
                 End If
                 If Trim(Me.txt_Conta_Corrente_Saida.Text) <> "" Then
-                    Filtro1 &= Monta_Filtro_Codigos("CD_CONTA_CORRENTE_SAIDA", Me.txt_Conta_Corrente_Saida.Text)
+                    Filtro1 &= Monta_Filtro_Codigos_And("CD_CONTA_CORRENTE_SAIDA", Me.txt_Conta_Corrente_Saida.Text)
                 End If
 
                 If Trim(Me.txt_Entidade.Text) <> "" Then
-                    Filtro1 &= Monta_Filtro_Codigos("TBL_ENTIDADES.CD_ENTIDADE", Me.txt_Entidade.Text)
+                    Filtro1 &= Monta_Filtro_Codigos_And("TBL_ENTIDADES.CD_ENTIDADE", Me.txt_Entidade.Text)
                 End If
 
                 frm_Principal.st_Status.Text = "Aguarde... Limpando Tabelas Temporárias."
@@ -108,7 +108,7 @@ Partial Public Class frm_Rel_Financeiro
     ''' to the caller's Catch. The result always starts with AND, so it must follow an existing
     ''' condition.
     ''' </summary>
-    Private Function Monta_Filtro_Codigos(campo As String, valores As String) As String
+    Private Function Monta_Filtro_Codigos_And(campo As String, valores As String) As String
         Dim lCodigos As New System.Collections.Generic.List(Of String)
         For Each lValor As String In valores.Split(";"c)
             lCodigos.Add(Long.Parse(lValor, System.Globalization.NumberStyles.Integer, System.Globalization.CultureInfo.InvariantCulture).ToString(System.Globalization.CultureInfo.InvariantCulture))

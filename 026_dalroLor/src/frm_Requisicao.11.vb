@@ -19,22 +19,6 @@ Imports Ninject
 Partial Public Class frm_Requisicao
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' A trailing `As String` applies to every name in the list, so all four defaults are strings.
-    ''' </summary>
-    Dim Cod_Carteira_Padrao,
-        Cod_FrPagto_Padrao,
-        Cod_Frete_Padrao,
-        Cod_PrEntrega_Padrao As String
-    ''' <summary>
-    ''' All five SKC settings are strings read from the branch's additional data in Load. They stay
-    ''' Nothing when that query returns no row.
-    ''' </summary>
-    Dim Ds_Banco_Dados_SKC,
-        Ds_Senha_SKC,
-        Ds_Usuario_SKC,
-        Nr_Porta_SKC,
-        Ds_Endereco_Servidor_SKC As String
 
 
     ''' <summary>

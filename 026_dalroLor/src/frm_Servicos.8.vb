@@ -3,13 +3,6 @@ Imports System.ComponentModel
 Partial Public Class frm_Servicos
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' TbPermissoes is filled by Get_Permissao_Usuario when the form loads. frm_Detalhamento keeps
-    ''' the caller's name when the form is opened from another screen.
-    ''' </summary>
-    Dim TbServicos As ADODB.Recordset,
-            TbPermissoes As ADODB.Recordset,
-            frm_Detalhamento As String
 
     Private Sub frm_Servicos_FormClosed(sender As System.Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Try

@@ -209,13 +209,4 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
         End Try
     End Sub
 
-    ''' <summary>
-    ''' Wraps any value as a quoted SQL string literal and doubles embedded single quotes. For
-    ''' example, a'b becomes 'a''b' and 5 becomes '5'. Convert.ToString turns Nothing into an empty
-    ''' string, so a blank cell yields ''. Numeric columns are compared against these quoted
-    ''' strings, so the conversion is left to SQL Server.
-    ''' </summary>
-    Private Function Valor_Sql(ByVal valor As Object) As String
-        Return "'" & Replace(Convert.ToString(valor), "'", "''") & "'"
-    End Function
 End Class

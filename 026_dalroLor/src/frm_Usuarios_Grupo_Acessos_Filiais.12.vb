@@ -1,22 +1,6 @@
 Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Turns a cell or text value into an integer literal for the UPDATE text, so only digits and
-    ''' an optional sign reach the SQL. Example: " 0042 " gives "42" and "-7" gives "-7", but "4.2",
-    ''' "1.000", an empty value or a number beyond the Long range throws.
-    ''' </summary>
-    Private Function NumeroSql(valor As Object) As String
-        Dim numero As Long
-        ' Long.TryParse uses the current culture and integer style: surrounding spaces and a
-        ' leading sign pass, group separators and decimals do not.
-        If Long.TryParse(Convert.ToString(valor), numero) Then
-            Return numero.ToString(System.Globalization.CultureInfo.InvariantCulture)
-        End If
-        ' Nothing and DBNull turn into an empty string, fail the parse and end up here as well.
-        Throw New ArgumentException("Valor inválido: " & Convert.ToString(valor))
-    End Function
-
     Private Sub btn_Excluir_Click(sender As Object, e As EventArgs)
         Try
             Dim I As Integer = 0

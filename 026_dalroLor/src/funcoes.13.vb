@@ -21,7 +21,7 @@ Imports Mivorio.Empresarial.Enumeracoes
 Imports System.Net.Mail
 Imports Mivorio.Empresarial.IntegracaoBigData
 Imports Mivorio.Empresarial.IntegracaoApiPE
-Imports nMivorio.IntegracaoContabil
+Imports calviFen.IntegracaoContabil
 Imports Mivorio.Empresarial.IntegracaoDUIMP
 
 Partial Public Module Funcoes

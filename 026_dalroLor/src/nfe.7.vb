@@ -1493,10 +1493,6 @@ Partial Public Class nfe
 
     End Sub
 
-    Private Function Texto_SQL(valor As String) As String
-        Return Replace(valor, "'", "''")
-    End Function
-
     Private Function Numero_SQL(valor As String) As String
         Dim texto As String = Trim(valor)
         If texto = "" Then

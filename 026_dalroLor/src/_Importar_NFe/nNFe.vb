@@ -1,0 +1,22 @@
+Namespace _Importar_NFe
+    ''' <summary>
+    ''' One document in the NF-e import list (frm_Importar_NFe.dgv_Pesquisa): the properties are the
+    ''' grid's DataPropertyNames, which the header-click sort reads by name.
+    ''' </summary>
+    Public Class nNFe
+        Public Property X_IMPORTAR As Boolean
+        Public Property DS_DESTINO As String
+        Public Property nNF As String
+        Public Property CodigoLancamento As String
+        Public Property dEmi As String
+        Public Property xNomeEmitente As String
+        Public Property xNomeDestinatario As String
+        Public Property xUFDestinatario As String
+        Public Property nChave As String
+        Public Property tpNF As String
+        Public Property indPag As String
+        Public Property vTotal As String
+        Public Property xmlNFe As String
+        Public Property xImportado As String
+    End Class
+End Namespace
