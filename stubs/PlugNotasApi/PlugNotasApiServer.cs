@@ -1,9 +1,11 @@
 // Stand-in for the third-party NFS-e REST API (api.plugnotas.com.br) that 015_IntegradorTerceiroDocFiscal
 // calls. Endpoints: POST /nfse (emit a batch), GET /nfse/{id} (consult), GET /nfse/pdf/{id} (PDF of the
-// note), POST /nfse/cancelar/{id} (cancel) and GET /nfse/cancelar/status/{protocol}. Every call needs the
+// note), GET /nfse/xml/{id} (XML of the note), POST /nfse/cancelar/{id} (cancel), GET /nfse/cancelar/status/{protocol},
+// POST /nfse/tomador and PATCH /nfse/tomador/{cpfCnpj} (register and update a service taker). Every call needs the
 // x-api-key header given to the constructor (401 otherwise). Errors use the body {error:{message,data}}:
 // 400 for a batch that lacks required fields or a note that can no longer be cancelled, 404 for an unknown
-// id or protocol, 409 for an idIntegracao already emitted for the same provider CNPJ. Notes are authorised
+// id or protocol, 409 for an idIntegracao already emitted for the same provider CNPJ or a taker already
+// registered. Notes are authorised
 // as they are stored; there is no city hall behind this stand-in.
 using LocalApi;
 using Newtonsoft.Json;
@@ -27,6 +29,10 @@ namespace PlugNotasApi
 
         readonly string apiKey;
         readonly List<Nota> notas = new List<Nota>();
+        readonly Dictionary<string, JObject> tomadores = new Dictionary<string, JObject>();
+
+        /// <summary>The service takers registered so far, by CPF/CNPJ.</summary>
+        public JObject Tomador(string cpfCnpj) { lock (notas) return tomadores.TryGetValue(cpfCnpj, out var t) ? t : null; }
 
         public PlugNotasApiServer(string apiKey)
         {
@@ -53,6 +59,12 @@ namespace PlugNotasApi
             {
                 if (request.Method == "POST" && partes.Length == 1)
                     return Emitir(request.Body);
+                if (request.Method == "POST" && partes.Length == 2 && partes[1] == "tomador")
+                    return CadastrarTomador(request.Body);
+                if (request.Method == "PATCH" && partes.Length == 3 && partes[1] == "tomador")
+                    return AlterarTomador(partes[2], request.Body);
+                if (request.Method == "GET" && partes.Length == 3 && partes[1] == "xml")
+                    return Xml(partes[2]);
                 if (request.Method == "GET" && partes.Length == 2)
                     return Consultar(partes[1]);
                 if (request.Method == "GET" && partes.Length == 3 && partes[1] == "pdf")
@@ -192,6 +204,48 @@ namespace PlugNotasApi
                 "Codigo de verificacao: " + nota.CodigoVerificacao
             };
             return new LocalResponse { Status = 200, ContentType = "application/pdf", Body = PdfSimples(linhas) };
+        }
+
+        LocalResponse Xml(string id)
+        {
+            var nota = notas.FirstOrDefault(n => n.Id == id);
+            if (nota == null)
+                return Erro(404, "Nenhuma NFSe encontrada para o id informado.", new { id });
+
+            var xml = new System.Xml.Linq.XElement("Nfse",
+                new System.Xml.Linq.XElement("Numero", nota.Numero),
+                new System.Xml.Linq.XElement("CodigoVerificacao", nota.CodigoVerificacao),
+                new System.Xml.Linq.XElement("Situacao", nota.Status),
+                new System.Xml.Linq.XElement("Prestador", nota.Cnpj),
+                new System.Xml.Linq.XElement("Tomador", (string)nota.Enviada.SelectToken("tomador.cpfCnpj")),
+                new System.Xml.Linq.XElement("ValorServicos", ValorServico(nota).ToString("0.00", CultureInfo.InvariantCulture)));
+            return LocalResponse.Text(200, xml.ToString(), "application/xml");
+        }
+
+        LocalResponse CadastrarTomador(string corpo)
+        {
+            JObject tomador;
+            try { tomador = JObject.Parse(corpo); }
+            catch (JsonException) { return Erro(400, "O corpo deve ser um tomador.", new { fields = new { body = "tomador" } }); }
+
+            var cpfCnpj = (string)tomador["cpfCnpj"];
+            if (string.IsNullOrWhiteSpace(cpfCnpj) || string.IsNullOrWhiteSpace((string)tomador["razaoSocial"]))
+                return Erro(400, "Falha na validação do JSON de tomador.", new { fields = new { cpfCnpj = "obrigatório", razaoSocial = "obrigatório" } });
+            if (tomadores.ContainsKey(cpfCnpj))
+                return Erro(409, "Já existe um tomador com o CPF/CNPJ informado.", new { current = new { cnpj = cpfCnpj, razaoSocial = (string)tomadores[cpfCnpj]["razaoSocial"] } });
+
+            tomadores[cpfCnpj] = SemNulos(tomador);
+            return Json(201, new { message = "Tomador cadastrado com sucesso.", data = new { cpfCnpj } });
+        }
+
+        LocalResponse AlterarTomador(string cpfCnpj, string corpo)
+        {
+            if (!tomadores.TryGetValue(cpfCnpj, out var atual))
+                return Erro(404, "Nenhum tomador encontrado para o CPF/CNPJ informado.", new { id = cpfCnpj });
+
+            atual.Merge(SemNulos(JObject.Parse(corpo)), new JsonMergeSettings { MergeArrayHandling = MergeArrayHandling.Replace });
+            atual["cpfCnpj"] = cpfCnpj;
+            return Json(200, new { message = "Tomador alterado com sucesso.", data = new { cpfCnpj } });
         }
 
         // A one-page PDF with the given lines in Helvetica.

@@ -15,7 +15,7 @@ namespace Mivorio.Empresarial.BD
     /// query, and the read and write members the screens and services use. The provider and the
     /// connection come from the "Empresarial" configuration entry (ConfiguracaoConexao).
     /// </summary>
-    public class BancoContextoBase : DataConnection
+    public partial class BancoContextoBase : DataConnection
     {
         public BancoContextoBase() : this(ConfiguracaoConexao.ObterOpcoes())
         {

@@ -4,7 +4,7 @@ namespace Mivorio.Empresarial.BD.Tabelas
 {
     /// <summary>Company (TBL_EMPRESAS).</summary>
     [Table("TBL_EMPRESAS")]
-    public class Empresa
+    public partial class Empresa
     {
         [Column("CD_EMPRESA"), PrimaryKey]
         public int Codigo { get; set; }

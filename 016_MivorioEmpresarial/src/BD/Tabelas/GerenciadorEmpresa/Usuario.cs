@@ -4,7 +4,7 @@ namespace Mivorio.Empresarial.BD.Tabelas.GerenciadorEmpresa
 {
     /// <summary>System user (TBL_USUARIOS).</summary>
     [Table("TBL_USUARIOS")]
-    public class Usuario
+    public partial class Usuario
     {
         [Column("CD_CODUSUARIO"), PrimaryKey, Identity]
         public int Codigo { get; set; }

@@ -1,0 +1,18 @@
+using LinqToDB.Mapping;
+
+namespace Mivorio.Empresarial.BD.Tabelas
+{
+    /// <summary>City (TBL_ENDERECO_CIDADES).</summary>
+    [Table("TBL_ENDERECO_CIDADES")]
+    public partial class Cidade
+    {
+        [Column("CD_CIDADE"), PrimaryKey]
+        public int Codigo { get; set; }
+
+        [Column("CD_RAIS")]
+        public int CodigoRais { get; set; }
+
+        [Column("DS_UF")]
+        public string Uf { get; set; }
+    }
+}

@@ -1,0 +1,74 @@
+using LinqToDB.Mapping;
+using Mivorio.Empresarial.Utilitarios.Enums.Faturamento;
+using System;
+
+namespace Mivorio.Empresarial.BD.Tabelas
+{
+    /// <summary>Sales invoice (TBL_NOTAS_FATURAMENTO).</summary>
+    [Table("TBL_NOTAS_FATURAMENTO")]
+    public partial class NotaFiscal : Ifiltros
+    {
+        [Column("CD_LANCAMENTO"), PrimaryKey]
+        public int Codigo { get; set; }
+
+        [Column("DS_CHAVE_ELETRONICA")]
+        public string ChaveEletronica { get; set; }
+
+        [Column("CD_EMPRESA")]
+        public int CodigoEmpresa { get; set; }
+
+        [Column("CD_ENTIDADE")]
+        public int CodigoEntidade { get; set; }
+
+        [Column("CD_FILIAL")]
+        public int CodigoFilial { get; set; }
+
+        [Column("CD_FORMA_PAGAMENTO")]
+        public int CodigoFormaPagamento { get; set; }
+
+        [Column("CD_FRETE")]
+        public int CodigoFrete { get; set; }
+
+        [Column("CD_SERIE")]
+        public int CodigoSerie { get; set; }
+
+        [Column("CD_SERIE_NOTA")]
+        public string CodigoSerieNota { get; set; }
+
+        [Column("CD_STATUS_NFE_RETORNO")]
+        public int? CodigoStatusNfeRetorno { get; set; }
+
+        [Column("DT_CADASTRO")]
+        public DateTime DataCadastro { get; set; }
+
+        [Column("DT_EMISSAO")]
+        public DateTime? DataEmissao { get; set; }
+
+        [Column("NR_DOCUMENTO")]
+        public string NumeroDocumento { get; set; }
+
+        [Column("DS_OBSERVACAO")]
+        public string Observacao { get; set; }
+
+        [Column("CD_STATUS")]
+        public EStatusLancamento Status { get; set; }
+
+        [Column("VL_VALOR")]
+        public decimal Valor { get; set; }
+
+        [Column("VL_BASE_IPI")]
+        public decimal ValorBaseIpi { get; set; }
+
+        [Column("VL_DESCONTO")]
+        public decimal ValorDesconto { get; set; }
+
+        [Column("VL_FRETE")]
+        public decimal ValorFrete { get; set; }
+
+        [Column("VL_OUTRAS")]
+        public decimal ValorOutras { get; set; }
+
+        [Column("VL_SEGURO")]
+        public decimal ValorSeguro { get; set; }
+    }
+}

@@ -1,0 +1,16 @@
+using System;
+using System.ComponentModel;
+
+namespace Mivorio.Empresarial.Utilitarios
+{
+    public static class UtilitarioEnumerador
+    {
+        /// <summary>The [Description] text of the enum value, or its name when it has none.</summary>
+        public static string BuscarDescricaoEnumerador(this Enum valor)
+        {
+            var campo = valor.GetType().GetField(valor.ToString());
+            var descricao = campo == null ? null : (DescriptionAttribute)Attribute.GetCustomAttribute(campo, typeof(DescriptionAttribute));
+            return descricao?.Description ?? valor.ToString();
+        }
+    }
+}
