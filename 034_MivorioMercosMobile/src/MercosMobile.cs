@@ -93,13 +93,13 @@ namespace Mivorio.MercosMobile
 
         private void ExportacoesCliente()
         {
-            new ClienteServico(_contexto, _configuracao).ExportarCliente();
+            new Servicos.Cliente.ClienteServico(_contexto, _configuracao).ExportarCliente();
             ClienteTabelaPrecoServico.IntegrarTabelasPrecoCliente(_contexto, _configuracao);
         }
 
         private void ImportacoesCliente()
         {
-            new ClienteServico(_contexto, _configuracao).ImportarCliente();
+            new Servicos.Cliente.ClienteServico(_contexto, _configuracao).ImportarCliente();
         }
 
         private void IntegracoesPromocao()

@@ -21,6 +21,14 @@ namespace Mivorio.MercosMobile.Api
         private readonly string _aplicacaoToken;
         private readonly string _empresaToken;
 
+        /// <summary>
+        /// Base addresses of the production and sandbox services (before the API version); a run may
+        /// point them at another host.
+        /// </summary>
+        public static string UrlProducao { get; set; } = "https://app.mercos.com/api/";
+
+        public static string UrlHomologacao { get; set; } = "https://sandbox.mercos.com/api/";
+
         //Consulta utilizada para obter a
         //Url base da API de acordo com o ambiente de integração
         public ApiBase(string aplicacaoToken, string empresaToken, bool homologacao, string versionamentoApi)
@@ -35,9 +43,9 @@ namespace Mivorio.MercosMobile.Api
         private string ValidarAmbienteIntegracao(bool homologacao, string versionamentoApi)
         {
             if (homologacao == false)
-                return "https://app.mercos.com/api/" + versionamentoApi + "/";
+                return UrlProducao + versionamentoApi + "/";
 
-            return "https://sandbox.mercos.com/api/" + versionamentoApi + "/";
+            return UrlHomologacao + versionamentoApi + "/";
         }
 
         //Consulta utilizada para Executar uma requisição do RestSharp

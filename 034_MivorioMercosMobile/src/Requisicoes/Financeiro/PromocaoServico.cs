@@ -108,7 +108,7 @@ namespace Mivorio.MercosMobile.Requisicoes.Financeiro
                             _requisicaoApi.Alterar(PopularEntidadeIntegracao(produto,
                             (long)materialApi.CodigoMaterialApi),
                             materialPromocaoIntegracaoApi.CodigoPromocaoApi,
-                            EnumIntegracoesUrls.Promocoes)));
+                            EnumIntegracoesUrls.Promocao)));
                     }
                 }
                 catch (Exception ex)

@@ -3,15 +3,12 @@ using Mivorio.Empresarial.BD;
 using Mivorio.Empresarial.BD.Tabelas;
 using Mivorio.Empresarial.BD.Tabelas.MercosMobile;
 using Mivorio.Empresarial.BD.Tabelas.MercosMobile.Enumeradores;
-using Mivorio.Empresarial.Entities.Cadastros;
 using Mivorio.Empresarial.Negocios.Cadastros;
 using Mivorio.Empresarial.Negocios.Contabilidade;
 using Mivorio.Empresarial.Repositorio.ConfiguracoesEmpresa;
-using Mivorio.Empresarial.Repositorio.DapperSql.Faturamentos;
 using Mivorio.Empresarial.Utilitarios;
 using Mivorio.MercosMobile.Entidades.Cliente;
 using Mivorio.MercosMobile.Entidades.Configuracao;
-using Mivorio.MercosMobile.Entidades.Configuracao.Enumeradores;
 using Mivorio.MercosMobile.Entidades.Pedido;
 using Mivorio.MercosMobile.Requisicoes;
 using Mivorio.MercosMobile.Requisicoes.Enumeradores;
@@ -19,7 +16,6 @@ using Mivorio.MercosMobile.Requisicoes.Exeption;
 using System;
 using System.Linq;
 using RestSharp;
-using Mivorio.MercosMobile.Entidades.Cliente.Parametros;
 using Mivorio.Empresarial.BD.Tabelas.Faturamento;
 
 namespace Mivorio.MercosMobile.Servicos.Pedido

@@ -9,7 +9,6 @@ using Mivorio.Empresarial.BD.Tabelas.MercosMobile.Enumeradores;
 using Mivorio.Empresarial.DBO;
 using Mivorio.Empresarial.Entities.Faturamento;
 using Mivorio.Empresarial.Entities.Integracoes.Mercos;
-using Mivorio.Empresarial.Excessions;
 using Mivorio.Empresarial.Negocios.Cadastros;
 using Mivorio.Empresarial.Negocios.Faturamento;
 using Mivorio.Empresarial.Negocios.Faturamento.Pedidos;
@@ -21,7 +20,6 @@ using Mivorio.Empresarial.Repositorio.Estoque.Cadastros;
 using Mivorio.Empresarial.Repositorio.Faturamentos.Cadastros;
 using Mivorio.Empresarial.Repositorio.Faturamentos.Pedidos;
 using Mivorio.Empresarial.Repositorio.Financeiro;
-using Mivorio.Empresarial.Repositorio.MercosMobile;
 using Mivorio.Empresarial.Utilitarios;
 using Mivorio.MercosMobile.Entidades.Cliente;
 using Mivorio.MercosMobile.Entidades.Configuracao;
@@ -388,6 +386,15 @@ namespace Mivorio.MercosMobile.Servicos.Pedido
         }
 
         /// <summary>
+        /// The registration of the order's carrier: the one linked to the carrier's code in the
+        /// sales-force service (EntidadeTransportadoraApi of this branch), or null when none is.
+        /// </summary>
+        private int? ValidarTransportador(PedidoIntegracao pedidoMercos)
+        {
+            return _buscaEntidadeServico.BuscarEntidadeTransportadoraApi(pedidoMercos.CodigoTransportador, _configuracao.CodigoEmpresa, _configuracao.CodigoFilial)?.CodigoEntidade;
+        }
+
+        /// <summary>
         /// The client's own freight wins over the filial's default order freight.
         /// </summary>
         private int ValidarFrete(int codigoClienteMercos)
@@ -521,7 +528,7 @@ namespace Mivorio.MercosMobile.Servicos.Pedido
         private string PopularDescricaoInterna(PedidoIntegracao pedidoMercos)
         {
             // Null or blank values leave the payment term out of the internal note.
-            string formaPagamento = pedidoMercos.CamposExtras?.FirstOrDefault(x => x.Nome == "Prazo de Pagamento")?.Valor ?? null;
+            string formaPagamento = pedidoMercos.CamposExtras?.FirstOrDefault(x => x.Nome == "Prazo de Pagamento")?.Valor?.ToString() ?? null;
 
             return $"Pedido Mobile: {pedidoMercos.Numero}" + (string.IsNullOrWhiteSpace(formaPagamento) ? "" : $" | Prazo de Pagamento: {formaPagamento}");
         }

@@ -8,7 +8,6 @@ using Mivorio.MercosMobile.Api;
 using Mivorio.MercosMobile.Requisicoes.Enumeradores;
 using Mivorio.MercosMobile.Entidades.Pedido;
 using Mivorio.MercosMobile.Requisicoes;
-using Mivorio.MercosMobile.Entidades.Empresa;
 using Newtonsoft.Json;
 using Mivorio.Empresarial.Utilitarios;
 using Mivorio.Empresarial.Repositorio.Faturamentos.Cadastros;
