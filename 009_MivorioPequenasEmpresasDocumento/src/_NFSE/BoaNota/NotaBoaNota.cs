@@ -107,7 +107,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.BoaNota
 
         private string[] GetSchemas()
         {
-            return new[] { Resources.BoaNota_nfse, Resources.BoaNota_xmldsig_core_schema20020212 };
+            return new[] { Properties.Resources.BoaNota_nfse, Properties.Resources.BoaNota_xmldsig_core_schema20020212 };
         }
 
         private string GetXmlConsultarSituacaoLoteRpsEnvio(string protocolo)

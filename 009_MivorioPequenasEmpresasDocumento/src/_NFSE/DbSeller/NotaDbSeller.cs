@@ -41,7 +41,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.DbSeller
         /// <returns>Xml do documento eletrônico</returns>
         private string GetXmlEnviarLoteRpsEnvio()
         {
-            var EnviarLoteRpsEnvio = new EnviarLoteRpsEnvio
+            var enviarLoteRpsEnvio = new EnviarLoteRpsEnvio
             {
                 LoteRps = new tcLoteRps
                 {
@@ -56,15 +56,15 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.DbSeller
 
             // This runs before signing so that the serialized content being signed matches what
             // GetXml later emits.
-            SetSpecifiedProperty(EnviarLoteRpsEnvio);
+            SetSpecifiedProperty(enviarLoteRpsEnvio);
 
             // The RPS is signed first, over its InfRps id, and the lot second, over the LoteRps
             // id. The lot signature covers the lot content, including the RPS signature, so
             // reversing these two steps would leave the inner signature outside the signed
             // content.
-            EnviarLoteRpsEnvio.LoteRps.ListaRps[0].Signature = XmlUtils.GetSignature<SignatureType>(EnviarLoteRpsEnvio.LoteRps.ListaRps[0], EnviarLoteRpsEnvio.LoteRps.ListaRps[0].InfRps.id, Certificado);
-            EnviarLoteRpsEnvio.Signature = XmlUtils.GetSignature<SignatureType>(EnviarLoteRpsEnvio, EnviarLoteRpsEnvio.LoteRps.id, Certificado);
-            Xml = GetXml(EnviarLoteRpsEnvio, new[] { Properties.Resources.DbSeller_nfse, Properties.Resources.DbSeller_xmldsig_core_schema20020212 });
+            enviarLoteRpsEnvio.LoteRps.ListaRps[0].Signature = XmlUtils.GetSignature<SignatureType>(enviarLoteRpsEnvio.LoteRps.ListaRps[0], enviarLoteRpsEnvio.LoteRps.ListaRps[0].InfRps.id, Certificado);
+            enviarLoteRpsEnvio.Signature = XmlUtils.GetSignature<SignatureType>(enviarLoteRpsEnvio, enviarLoteRpsEnvio.LoteRps.id, Certificado);
+            Xml = GetXml(enviarLoteRpsEnvio, new[] { Properties.Resources.DbSeller_nfse, Properties.Resources.DbSeller_xmldsig_core_schema20020212 });
             return Xml;
         }
 

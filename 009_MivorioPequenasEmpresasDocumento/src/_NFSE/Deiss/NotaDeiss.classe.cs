@@ -27,13 +27,13 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Deiss
         /// </summary>
         private string GetCabecalho()
         {
-            var cabecalho = new cabecalho
+            var cabecalhoEnvio = new cabecalho
             {
                 versao = "2.07",
                 versaoDados = "2.07"
 
             };
-            return GetXml(cabecalho);
+            return GetXml(cabecalhoEnvio);
         }
 
         /// <summary>

@@ -109,8 +109,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Dueto
             // The XML declaration is removed because the document is embedded inside another
             // element by GetXmlHeader.
             this.Xml = GetXml(enviarRps,
-                                              Resources.Dueto_nfse,
-                                              Resources.Dueto_xmldsig_core_schema20020212).Replace("<?xml version=\"1.0\" encoding=\"utf-8\"?>", "");
+                                              Properties.Resources.Dueto_nfse,
+                                              Properties.Resources.Dueto_xmldsig_core_schema20020212).Replace("<?xml version=\"1.0\" encoding=\"utf-8\"?>", "");
 
             return GetXmlHeader("RecepcionarLoteRps", this.Xml);
         }

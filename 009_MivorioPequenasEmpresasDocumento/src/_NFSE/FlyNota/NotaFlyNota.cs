@@ -6,6 +6,8 @@ using System.Xml;
 using System.Xml.XPath;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.FlyNota.Resources.Class;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Resources.Class.Abstract;
+using Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Resources.Class;
+using Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Resources.Enums;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos.Properties;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Class;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Enums;
@@ -246,8 +248,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.FlyNota
         {
             return new[]
                    {
-                       Resources.FlyNota_nfse_v01,
-                       Resources.FlyNota_xmldsig_core_schema_v01
+                       Properties.Resources.FlyNota_nfse_v01,
+                       Properties.Resources.FlyNota_xmldsig_core_schema_v01
                    };
         }
 

@@ -21,7 +21,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IssOnline
 
 		private string GetXmlEnviarLoteRpsEnvio()
         {
-            var xmlRequest = new NFSE
+            var xmlRequest = new Resources.Class.NFSE
             {
                 IDENTIFICACAO = GetIDENTIFICACAO(),
                 NOTAS = GetNOTAS()

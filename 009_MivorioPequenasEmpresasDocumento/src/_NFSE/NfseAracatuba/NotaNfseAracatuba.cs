@@ -6,7 +6,6 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseAracatuba
     using System.Security.Cryptography.X509Certificates;
     using Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseAracatuba.Resources.Class;
     using Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Resources.Class;
-    using Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Resources.Class.WebService;
     using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Enums;
     using Mivorio.PequenasEmpresas.Utils;
     using dados = NfseAracatuba.Resources.Class;

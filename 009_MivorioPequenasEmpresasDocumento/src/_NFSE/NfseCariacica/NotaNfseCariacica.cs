@@ -10,6 +10,7 @@ using Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Resources.Enums;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Class;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Enums;
 using Mivorio.PequenasEmpresas.Utils;
+using Servico = Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseCariacica.Resources.Servico;
 
 namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseCariacica
 {

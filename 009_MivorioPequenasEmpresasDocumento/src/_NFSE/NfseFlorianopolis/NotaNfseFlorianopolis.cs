@@ -25,7 +25,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseFlorianopolis
         {
             // The request object is turned into XML together with the Florianopolis schema
             // resource.
-            return GetXml(GetInfRequisicao(), new[] {Resources.Florianopolis_nfse});
+            return GetXml(GetInfRequisicao(), new[] {Properties.Resources.Florianopolis_nfse});
         }
 
         private tcInfRequisicao GetInfRequisicao()

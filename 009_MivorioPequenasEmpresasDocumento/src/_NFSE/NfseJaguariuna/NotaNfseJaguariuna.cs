@@ -25,7 +25,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJaguariuna
         private string GetXmlNfe()
         {
             // A single notafiscal element per document.
-            var nfe = new nfe
+            var nota = new nfe
             {
                 notafiscal = new[]
                 {
@@ -42,7 +42,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJaguariuna
             // Stores the result in Xml as well as returning it.
             // Properties.Resources.Jaguariuna_nfse is passed to GetXml together with the document
             // object.
-            Xml = GetXml(nfe, new[] { Properties.Resources.Jaguariuna_nfse });
+            Xml = GetXml(nota, new[] { Properties.Resources.Jaguariuna_nfse });
 
             return Xml;
         }

@@ -11,7 +11,7 @@ using System.Xml.XPath;
 
 namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseRecife
 {
-    sealed class NotaRecife : Resources.Class.Abstract.NotaEletronicaServico
+    sealed class NotaRecife : _NFSE.Resources.Class.Abstract.NotaEletronicaServico
     {
         public NotaRecife(X509Certificate2 certificado, Ambiente ambiente)
             : base(certificado, ambiente)

@@ -15,6 +15,7 @@ using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Class;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Enums;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos.WsNotaGefiscoProducao;
 using Mivorio.PequenasEmpresas.Utils;
+using Tomador = Mivorio.PequenasEmpresas.DocumentosEletronicos.WsNotaGefiscoProducao.Tomador;
 
 #endregion
 

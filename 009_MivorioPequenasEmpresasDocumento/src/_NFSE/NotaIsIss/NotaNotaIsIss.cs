@@ -37,7 +37,7 @@ return result;
 
 private string GetXmlEnviarLoteRpsEnvio()
 {
-var tcLoteRps = new EnviarLoteRpsEnvio
+var loteRpsEnvio = new EnviarLoteRpsEnvio
 {
 //O atributo Id do tcLoteRps possui um tipo TIdLote, de acordo com o XSD TiposNFe_v03.xsd, não pode começar com números,
 //então, ou ele não pode ser incluído, ou deve ser iniciado em seu valor com algo que não seja número. Default: "lote"
@@ -54,13 +54,13 @@ ListaRps = GetListaRps()
 };
 
 ////Assinando todos os nós de assinatura primeiro pois RPS precisa estar assinado para assinatura do tcLoteRps.
-tcLoteRps.LoteRps.ListaRps[0].Signature = XmlUtils.GetSignature<SignatureType>(tcLoteRps.LoteRps.ListaRps[0], tcLoteRps.LoteRps.ListaRps[0].InfDeclaracaoPrestacaoServico.Rps.Id, Certificado);
+loteRpsEnvio.LoteRps.ListaRps[0].Signature = XmlUtils.GetSignature<SignatureType>(loteRpsEnvio.LoteRps.ListaRps[0], loteRpsEnvio.LoteRps.ListaRps[0].InfDeclaracaoPrestacaoServico.Rps.Id, Certificado);
 // The batch signature must be computed after the RPS signature has been set, because the batch
 // signature covers the signed RPS inside it. Reversing these two lines would produce a batch
 // signature over an unsigned RPS.
-tcLoteRps.Signature = XmlUtils.GetSignature<SignatureType>(tcLoteRps, tcLoteRps.LoteRps.Id, Certificado);
+loteRpsEnvio.Signature = XmlUtils.GetSignature<SignatureType>(loteRpsEnvio, loteRpsEnvio.LoteRps.Id, Certificado);
 
-return GetXml(tcLoteRps);
+return GetXml(loteRpsEnvio);
 }
 
 private string GetXmlConsultarSituacaoLoteRpsEnvio(string protocolo)

@@ -41,7 +41,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss2_03
 
 
                 var tcDeclaracaoPrestacaoServico1 = new tcDeclaracaoPrestacaoServico();
-                var tcDeclaracaoPrestacaoServico = tcDeclaracaoPrestacaoServico1;
+                var declaracaoPrestacaoServico = tcDeclaracaoPrestacaoServico1;
 
                 // The Id is the reference the signature at the signing step points to, so it must
                 // be set before signing. Example: Numero 15 gives "rps15".
@@ -55,7 +55,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss2_03
                            this.NFSETransmitir.DataEmissao.Day, this.NFSETransmitir.DataEmissao.Hour, this.NFSETransmitir.DataEmissao.Minute, this.NFSETransmitir.DataEmissao.Second);
                 infRps.Status = (sbyte)this.NFSETransmitir.Status;
 
-                tcDeclaracaoPrestacaoServico.InfDeclaracaoPrestacaoServico = infDeclaracaoPrestacaoServico;
+                declaracaoPrestacaoServico.InfDeclaracaoPrestacaoServico = infDeclaracaoPrestacaoServico;
                 infDeclaracaoPrestacaoServico.Rps = infRps;
                 infDeclaracaoPrestacaoServico.Servico = GetServico(dados);
                 infDeclaracaoPrestacaoServico.Prestador = GetPrestador(dados);
@@ -68,12 +68,12 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss2_03
                 infDeclaracaoPrestacaoServico.IncentivoFiscal = 1;
 
                 //monta xml de recibo provisório de serviços
-                var gerarNfseEnvio = new GerarNfseEnvio { Rps = tcDeclaracaoPrestacaoServico };
+                var gerarNfseEnvio = new GerarNfseEnvio { Rps = declaracaoPrestacaoServico };
 
 
                 // Called before signing and serializing, so whatever it changes is part of both.
-                SetSpecifiedProperty(tcDeclaracaoPrestacaoServico);
-                tcDeclaracaoPrestacaoServico.Signature = tcDeclaracaoPrestacaoServico.InfDeclaracaoPrestacaoServico.GetSignature<SignatureType>(tcDeclaracaoPrestacaoServico.InfDeclaracaoPrestacaoServico.Id, this.Certificado);
+                SetSpecifiedProperty(declaracaoPrestacaoServico);
+                declaracaoPrestacaoServico.Signature = declaracaoPrestacaoServico.InfDeclaracaoPrestacaoServico.GetSignature<SignatureType>(declaracaoPrestacaoServico.InfDeclaracaoPrestacaoServico.Id, this.Certificado);
                 this.Xml = GetXml(gerarNfseEnvio, new string[] { DocumentosEletronicos.Properties.Resources.Simpliss_nfse, DocumentosEletronicos.Properties.Resources.Simpliss_xmldsig_core_schema20020212 });
 
                 var sb = new StringBuilder();

@@ -14,6 +14,7 @@ using Mivorio.PequenasEmpresas.DocumentosEletronicos.Util;
 using Mivorio.PequenasEmpresas.Utils;
 using RestSharp;
 using RestSharp.Deserializers;
+using RestSharp.Serialization.Json;
 using System.Xml.Linq;
 using System.Xml.XPath;
 

@@ -65,8 +65,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFE.Resources.Class
         {
             // The constructor only stores its arguments and does not validate them. A null nfe or
             // certificate only fails later, when the XML is built or signed. regimeTributario is
-            // not assigned here, so it keeps whatever value it already holds when GetImpostoICMS
-            // reads it.
+            // taken from the emitter in GetEmitente, before GetImpostoICMS reads it.
             certificado = certificadoDigital;
             versaoLayout = versao;
             this.nfe = nfe;
@@ -279,6 +278,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFE.Resources.Class
         /// <returns>Retorna os dados do emitente</returns>
         private TNFeInfNFeEmit GetEmitente(Emitente emitente)
         {
+            regimeTributario = emitente.RegimeTributario;
             // The emitter is tagged as CNPJ when the document has more than 11 characters, and as
             // CPF otherwise, so an 11-digit value becomes CPF. The value itself is left-padded
             // with zeros to 14 characters in either case, the same padding used when building the

@@ -307,7 +307,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaFiorilli.Reso
 
             // ResponsavelRetencao is set only when the ISS is withheld, and it takes the same
             // numeric value as IssRetido.
-            if (NFSETransmitir.Servico.IssRetido != IssRetido.IssNaoRetido)
+            if ((int)NFSETransmitir.Servico.IssRetido != (int)IssRetido.IssNaoRetido)
             {
                 tt.ResponsavelRetencao = (sbyte)NFSETransmitir.Servico.IssRetido;
             }

@@ -37,11 +37,14 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Resources.Class.A
 
         protected abstract object GetReturnTrasmitir(object webMethodReturn);
 
-        protected abstract object[] GetWebMethodParamsTransmitir();
+        protected virtual object[] GetWebMethodParamsTransmitir()
+            => throw new NotSupportedException("O provedor " + GetType().Name + " não oferece esta operação.");
 
-        protected abstract object[] GetWebMethodParamsCancelar(NFSECancelar dados);
+        protected virtual object[] GetWebMethodParamsCancelar(NFSECancelar dados)
+            => throw new NotSupportedException("O provedor " + GetType().Name + " não oferece esta operação.");
 
-        protected abstract object[] GetWebMethodParamsConsultar(NFSEConsultar dados);
+        protected virtual object[] GetWebMethodParamsConsultar(NFSEConsultar dados)
+            => throw new NotSupportedException("O provedor " + GetType().Name + " não oferece esta operação.");
 
         protected abstract NFSERetorno GetNFSERetorno(object webMethodReturn);
 
@@ -141,6 +144,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Resources.Class.A
                 XmlUtils.ValidadeSchema(xml, schemas);
             return xml;
         }
+
+        protected string GetXml<T>(T obj, params string[] schemas) => GetXml((object)obj, schemas);
 
         protected virtual IWebService GetWebService()
         {

@@ -1,0 +1,9 @@
+// Layout classes and enums that the code of this namespace uses, with the members it uses.
+namespace Mivorio.PequenasEmpresas.DocumentosEletronicos.SemfazProducao
+{
+    /// <summary>Cliente SOAP do serviço (proxy), com os métodos que o código chama; o endereço vem de Url.</summary>
+    [System.Web.Services.WebServiceBinding(Name = "NfseWSService", Namespace = "http://tempuri.org/")]
+    public partial class NfseWSService : System.Web.Services.Protocols.SoapHttpClientProtocol
+    {
+    }
+}

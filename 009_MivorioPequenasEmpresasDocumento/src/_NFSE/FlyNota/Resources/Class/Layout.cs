@@ -1,0 +1,158 @@
+// Layout classes and enums that the code of this namespace uses, with the members it uses.
+namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.FlyNota.Resources.Class
+{
+    public partial class CancelarNfseEnvio
+    {
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.FlyNota.Resources.Class.tcPedidoCancelamento Pedido { get; set; }
+    }
+    public partial class CancelarNfseEnvioPedido
+    {
+    }
+    public partial class ConsultarLoteRpsEnvio
+    {
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.FlyNota.Resources.Class.tcIdentificacaoPrestador Prestador { get; set; }
+        public string Protocolo { get; set; }
+    }
+    public partial class ConsultarSituacaoLoteRpsEnvio
+    {
+        public string Protocolo { get; set; }
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.FlyNota.Resources.Class.tcIdentificacaoPrestador Prestador { get; set; }
+    }
+    public partial class EnviarLoteRpsEnvio
+    {
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.FlyNota.Resources.Class.tcLoteRps LoteRps { get; set; }
+    }
+    public partial class EnviarLoteRpsEnvioLoteRps
+    {
+    }
+    public enum ItemChoiceType
+    {
+        Cnpj,
+        Cpf,
+    }
+    public partial class tcCondicaoPagamento
+    {
+        public string Condicao { get; set; }
+        public string QtdParcela { get; set; }
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.FlyNota.Resources.Class.tcParcelas Parcelas { get; set; }
+    }
+    public partial class tcContato
+    {
+        public string Telefone { get; set; }
+        public string Email { get; set; }
+    }
+    public partial class tcCpfCnpj
+    {
+        [System.Xml.Serialization.XmlElement("Cnpj", typeof(string))]
+        [System.Xml.Serialization.XmlElement("Cpf", typeof(string))]
+        [System.Xml.Serialization.XmlChoiceIdentifier("ItemElementName")]
+        public object Item { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
+        public Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.FlyNota.Resources.Class.ItemChoiceType ItemElementName { get; set; }
+    }
+    public partial class tcDadosServico
+    {
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.FlyNota.Resources.Class.tcValores Valores { get; set; }
+        public string ItemListaServico { get; set; }
+        public int CodigoCnae { get; set; }
+        public string Discriminacao { get; set; }
+        public int CodigoMunicipio { get; set; }
+    }
+    public partial class tcDadosTomador
+    {
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.FlyNota.Resources.Class.tcIdentificacaoTomador IdentificacaoTomador { get; set; }
+        public string RazaoSocial { get; set; }
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.FlyNota.Resources.Class.tcEndereco Endereco { get; set; }
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.FlyNota.Resources.Class.tcContato Contato { get; set; }
+    }
+    public partial class tcEndereco
+    {
+        public string Endereco { get; set; }
+        public string Numero { get; set; }
+        public string Complemento { get; set; }
+        public string Bairro { get; set; }
+        public int CodigoMunicipio { get; set; }
+        public string Uf { get; set; }
+        public int Cep { get; set; }
+    }
+    public partial class tcIdentificacaoNfse
+    {
+        public string Numero { get; set; }
+        public string Cnpj { get; set; }
+        public string InscricaoMunicipal { get; set; }
+        public int CodigoMunicipio { get; set; }
+    }
+    public partial class tcIdentificacaoPrestador
+    {
+        public string Cnpj { get; set; }
+        public string InscricaoMunicipal { get; set; }
+    }
+    public partial class tcIdentificacaoRps
+    {
+        public string Numero { get; set; }
+        public string Serie { get; set; }
+        public int Tipo { get; set; }
+    }
+    public partial class tcIdentificacaoTomador
+    {
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.FlyNota.Resources.Class.tcCpfCnpj CpfCnpj { get; set; }
+    }
+    public partial class tcInfPedidoCancelamento
+    {
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.FlyNota.Resources.Class.tcIdentificacaoNfse IdentificacaoNfse { get; set; }
+        public string CodigoCancelamento { get; set; }
+        [System.Xml.Serialization.XmlAttribute]
+        public string Id { get; set; }
+    }
+    public partial class tcInfRps
+    {
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.FlyNota.Resources.Class.tcIdentificacaoRps IdentificacaoRps { get; set; }
+        public global::System.DateTime DataEmissao { get; set; }
+        public sbyte NaturezaOperacao { get; set; }
+        public sbyte OptanteSimplesNacional { get; set; }
+        public sbyte IncentivadorCultural { get; set; }
+        public sbyte Status { get; set; }
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.FlyNota.Resources.Class.tcDadosServico Servico { get; set; }
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.FlyNota.Resources.Class.tcIdentificacaoPrestador Prestador { get; set; }
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.FlyNota.Resources.Class.tcDadosTomador Tomador { get; set; }
+        [System.Xml.Serialization.XmlAttribute]
+        public string Id { get; set; }
+        [System.Xml.Serialization.XmlElement("CondicaoPagamento")]
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.FlyNota.Resources.Class.tcCondicaoPagamento[] CondicaoPagamento { get; set; }
+    }
+    public partial class tcLoteRps
+    {
+        public string NumeroLote { get; set; }
+        public string Cnpj { get; set; }
+        public string InscricaoMunicipal { get; set; }
+        public int QuantidadeRps { get; set; }
+        [System.Xml.Serialization.XmlArrayItem("Rps", IsNullable = false)]
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.FlyNota.Resources.Class.tcRps[] ListaRps { get; set; }
+        [System.Xml.Serialization.XmlAttribute]
+        public string Id { get; set; }
+    }
+    public partial class tcParcelas
+    {
+        public string Parcela { get; set; }
+        public global::System.DateTime DataVencimento { get; set; }
+        public decimal Valor { get; set; }
+    }
+    public partial class tcPedidoCancelamento
+    {
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.FlyNota.Resources.Class.tcInfPedidoCancelamento InfPedidoCancelamento { get; set; }
+    }
+    public partial class tcRps
+    {
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.FlyNota.Resources.Class.tcInfRps InfRps { get; set; }
+    }
+    public partial class tcValores
+    {
+        public decimal ValorServicos { get; set; }
+        public decimal ValorIr { get; set; }
+        public sbyte IssRetido { get; set; }
+        public decimal ValorIss { get; set; }
+        public decimal BaseCalculo { get; set; }
+        public decimal Aliquota { get; set; }
+        public decimal ValorLiquidoNfse { get; set; }
+    }
+}

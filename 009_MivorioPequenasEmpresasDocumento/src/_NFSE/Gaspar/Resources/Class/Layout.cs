@@ -1,0 +1,181 @@
+// Layout classes and enums that the code of this namespace uses, with the members it uses.
+namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Gaspar.Resources.Class
+{
+    public partial class CancelarNfseEnvio
+    {
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Gaspar.Resources.Class.tcPedidoCancelamento Pedido { get; set; }
+        [System.Xml.Serialization.XmlElement(Namespace = "http://www.w3.org/2000/09/xmldsig#")]
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Gaspar.Resources.Class.SignatureType Signature { get; set; }
+    }
+    public partial class CancelarNfseEnvioPedido
+    {
+    }
+    public partial class ConsultarLoteRpsEnvio
+    {
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Gaspar.Resources.Class.tcIdentificacaoPrestador Prestador { get; set; }
+        public string Protocolo { get; set; }
+    }
+    public partial class ConsultarSituacaoLoteRpsEnvio
+    {
+        public string Protocolo { get; set; }
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Gaspar.Resources.Class.tcIdentificacaoPrestador Prestador { get; set; }
+    }
+    public partial class ConsultarSituacaoLoteRpsResposta
+    {
+        public object[] Items { get; set; }
+    }
+    public partial class ConsultarSituacaoLoteRpsRespostaItems
+    {
+    }
+    public partial class EnviarLoteRpsEnvio
+    {
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Gaspar.Resources.Class.tcLoteRps LoteRps { get; set; }
+    }
+    public partial class EnviarLoteRpsEnvioLoteRps
+    {
+    }
+    public partial class EnviarLoteRpsResposta
+    {
+        public global::System.Array ItemsElementName { get; set; }
+        public object[] Items { get; set; }
+    }
+    public partial class EnviarLoteRpsRespostaItems
+    {
+    }
+    public enum ItemChoiceType
+    {
+        CNPJ,
+        CPF,
+    }
+    public enum ItemsChoiceType3
+    {
+        Protocolo,
+    }
+    [System.Xml.Serialization.XmlType(Namespace = "http://www.w3.org/2000/09/xmldsig#")]
+    [System.Xml.Serialization.XmlRoot("Signature", Namespace = "http://www.w3.org/2000/09/xmldsig#", IsNullable = false)]
+    public partial class SignatureType
+    {
+        [System.Xml.Serialization.XmlAnyElement]
+        public global::System.Xml.XmlElement[] Any { get; set; }
+        [System.Xml.Serialization.XmlAnyAttribute]
+        public global::System.Xml.XmlAttribute[] AnyAttr { get; set; }
+    }
+    public partial class tcContato
+    {
+        public string Telefone { get; set; }
+        public string Email { get; set; }
+    }
+    public partial class tcCpfCnpj
+    {
+        [System.Xml.Serialization.XmlElement("CNPJ", typeof(string))]
+        [System.Xml.Serialization.XmlElement("CPF", typeof(string))]
+        [System.Xml.Serialization.XmlChoiceIdentifier("ItemElementName")]
+        public object Item { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
+        public Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Gaspar.Resources.Class.ItemChoiceType ItemElementName { get; set; }
+    }
+    public partial class tcDadosServico
+    {
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Gaspar.Resources.Class.tcValores Valores { get; set; }
+        public string ItemListaServico { get; set; }
+        public int CodigoCnae { get; set; }
+        public string Discriminacao { get; set; }
+        public int CodigoMunicipio { get; set; }
+    }
+    public partial class tcDadosTomador
+    {
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Gaspar.Resources.Class.tcIdentificacaoTomador IdentificacaoTomador { get; set; }
+        public string RazaoSocial { get; set; }
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Gaspar.Resources.Class.tcEndereco Endereco { get; set; }
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Gaspar.Resources.Class.tcContato Contato { get; set; }
+    }
+    public partial class tcEndereco
+    {
+        public string Endereco { get; set; }
+        public string Numero { get; set; }
+        public string Bairro { get; set; }
+        public int CodigoMunicipio { get; set; }
+        public string Uf { get; set; }
+        public int Cep { get; set; }
+    }
+    public partial class tcIdentificacaoNfse
+    {
+        public string Numero { get; set; }
+        public string Cnpj { get; set; }
+        public string InscricaoMunicipal { get; set; }
+        public int CodigoMunicipio { get; set; }
+    }
+    public partial class tcIdentificacaoPrestador
+    {
+        public string Cnpj { get; set; }
+        public string InscricaoMunicipal { get; set; }
+    }
+    public partial class tcIdentificacaoRps
+    {
+        public string Numero { get; set; }
+        public string Serie { get; set; }
+        public int Tipo { get; set; }
+    }
+    public partial class tcIdentificacaoTomador
+    {
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Gaspar.Resources.Class.tcCpfCnpj CpfCnpj { get; set; }
+        public string InscricaoMunicipal { get; set; }
+    }
+    public partial class tcInfPedidoCancelamento
+    {
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Gaspar.Resources.Class.tcIdentificacaoNfse IdentificacaoNfse { get; set; }
+        public string CodigoCancelamento { get; set; }
+        [System.Xml.Serialization.XmlAttribute]
+        public string id { get; set; }
+    }
+    public partial class tcInfRps
+    {
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Gaspar.Resources.Class.tcIdentificacaoRps IdentificacaoRps { get; set; }
+        public global::System.DateTime DataEmissao { get; set; }
+        public sbyte NaturezaOperacao { get; set; }
+        public sbyte OptanteSimplesNacional { get; set; }
+        public sbyte IncentivadorCultural { get; set; }
+        public sbyte Status { get; set; }
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Gaspar.Resources.Class.tcDadosServico Servico { get; set; }
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Gaspar.Resources.Class.tcIdentificacaoPrestador Prestador { get; set; }
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Gaspar.Resources.Class.tcDadosTomador Tomador { get; set; }
+        [System.Xml.Serialization.XmlAttribute]
+        public string id { get; set; }
+    }
+    public partial class tcLoteRps
+    {
+        public string NumeroLote { get; set; }
+        public string Cnpj { get; set; }
+        public string InscricaoMunicipal { get; set; }
+        public int QuantidadeRps { get; set; }
+        [System.Xml.Serialization.XmlArrayItem("Rps", IsNullable = false)]
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Gaspar.Resources.Class.tcRps[] ListaRps { get; set; }
+    }
+    public partial class tcPedidoCancelamento
+    {
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Gaspar.Resources.Class.tcInfPedidoCancelamento InfPedidoCancelamento { get; set; }
+    }
+    public partial class tcRps
+    {
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Gaspar.Resources.Class.tcInfRps InfRps { get; set; }
+        [System.Xml.Serialization.XmlElement(Namespace = "http://www.w3.org/2000/09/xmldsig#")]
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Gaspar.Resources.Class.SignatureType Signature { get; set; }
+    }
+    public partial class tcValores
+    {
+        public decimal ValorServicos { get; set; }
+        public decimal ValorDeducoes { get; set; }
+        public decimal ValorPis { get; set; }
+        public decimal ValorCofins { get; set; }
+        public decimal ValorInss { get; set; }
+        public decimal ValorIr { get; set; }
+        public decimal ValorCsll { get; set; }
+        public sbyte IssRetido { get; set; }
+        public decimal ValorIss { get; set; }
+        public decimal ValorIssRetido { get; set; }
+        public decimal BaseCalculo { get; set; }
+        public decimal Aliquota { get; set; }
+        public decimal ValorLiquidoNfse { get; set; }
+        public decimal DescontoIncondicionado { get; set; }
+    }
+}

@@ -1,0 +1,9 @@
+// Layout classes and enums that the code of this namespace uses, with the members it uses.
+namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseGiap
+{
+    public partial class Nfse
+    {
+        public object[] Items { get; set; }
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseGiap.Resources.Class.NfseCancelaNota NotaCancelar { get; set; }
+    }
+}

@@ -1,0 +1,155 @@
+// Layout classes and enums that the code of this namespace uses, with the members it uses.
+namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Tinus.Resources.Class
+{
+    [System.Xml.Serialization.XmlType(Namespace = "http://tempuri.org")]
+    [System.Xml.Serialization.XmlRoot(Namespace = "http://tempuri.org", IsNullable = false)]
+    public partial class ConsultarNfseEnvioPeriodoEmissao
+    {
+    }
+    [System.Xml.Serialization.XmlType(Namespace = "http://tempuri.org")]
+    [System.Xml.Serialization.XmlRoot(Namespace = "http://tempuri.org", IsNullable = false)]
+    public partial class EnviarLoteRpsEnvio
+    {
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Tinus.Resources.Class.tcLoteRps LoteRps { get; set; }
+        [System.Xml.Serialization.XmlElement(Namespace = "http://www.w3.org/2000/09/xmldsig#")]
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Tinus.Resources.Class.SignatureType Signature { get; set; }
+    }
+    [System.Xml.Serialization.XmlType(Namespace = "http://tempuri.org")]
+    [System.Xml.Serialization.XmlRoot(Namespace = "http://tempuri.org", IsNullable = false)]
+    public partial class EnviarLoteRpsEnvioLoteRps
+    {
+    }
+    [System.Xml.Serialization.XmlType(Namespace = "http://tempuri.org")]
+    public enum ItemChoiceType
+    {
+        Cnpj,
+        Cpf,
+    }
+    [System.Xml.Serialization.XmlType(Namespace = "http://tempuri.org")]
+    [System.Xml.Serialization.XmlRoot(Namespace = "http://tempuri.org", IsNullable = false)]
+    public partial class ListaMensagemRetorno
+    {
+        public string MensagemRetorno { get; set; }
+    }
+    [System.Xml.Serialization.XmlType(Namespace = "http://www.w3.org/2000/09/xmldsig#")]
+    [System.Xml.Serialization.XmlRoot("Signature", Namespace = "http://www.w3.org/2000/09/xmldsig#", IsNullable = false)]
+    public partial class SignatureType
+    {
+        [System.Xml.Serialization.XmlAnyElement]
+        public global::System.Xml.XmlElement[] Any { get; set; }
+        [System.Xml.Serialization.XmlAnyAttribute]
+        public global::System.Xml.XmlAttribute[] AnyAttr { get; set; }
+    }
+    [System.Xml.Serialization.XmlType(Namespace = "http://tempuri.org")]
+    public partial class tcContato
+    {
+        public string Telefone { get; set; }
+        public string Email { get; set; }
+    }
+    [System.Xml.Serialization.XmlType(Namespace = "http://tempuri.org")]
+    public partial class tcCpfCnpj
+    {
+        [System.Xml.Serialization.XmlElement("Cnpj", typeof(string))]
+        [System.Xml.Serialization.XmlElement("Cpf", typeof(string))]
+        [System.Xml.Serialization.XmlChoiceIdentifier("ItemElementName")]
+        public object Item { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
+        public Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Tinus.Resources.Class.ItemChoiceType ItemElementName { get; set; }
+    }
+    [System.Xml.Serialization.XmlType(Namespace = "http://tempuri.org")]
+    public partial class tcDadosServico
+    {
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Tinus.Resources.Class.tcValores Valores { get; set; }
+        public string ItemListaServico { get; set; }
+        public int CodigoCnae { get; set; }
+        public string CodigoTributacaoMunicipio { get; set; }
+        public string Discriminacao { get; set; }
+        public int CodigoMunicipio { get; set; }
+    }
+    [System.Xml.Serialization.XmlType(Namespace = "http://tempuri.org")]
+    public partial class tcDadosTomador
+    {
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Tinus.Resources.Class.tcIdentificacaoTomador IdentificacaoTomador { get; set; }
+        public string RazaoSocial { get; set; }
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Tinus.Resources.Class.tcEndereco Endereco { get; set; }
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Tinus.Resources.Class.tcContato Contato { get; set; }
+    }
+    [System.Xml.Serialization.XmlType(Namespace = "http://tempuri.org")]
+    public partial class tcEndereco
+    {
+        public string Endereco { get; set; }
+        public string Numero { get; set; }
+        public string Bairro { get; set; }
+        public int CodigoMunicipio { get; set; }
+        public string Uf { get; set; }
+        public int Cep { get; set; }
+    }
+    [System.Xml.Serialization.XmlType(Namespace = "http://tempuri.org")]
+    public partial class tcIdentificacaoIntermediarioServico
+    {
+    }
+    [System.Xml.Serialization.XmlType(Namespace = "http://tempuri.org")]
+    public partial class tcIdentificacaoPrestador
+    {
+        public string Cnpj { get; set; }
+        public string InscricaoMunicipal { get; set; }
+    }
+    [System.Xml.Serialization.XmlType(Namespace = "http://tempuri.org")]
+    public partial class tcIdentificacaoRps
+    {
+        public string Numero { get; set; }
+        public string Serie { get; set; }
+        public int Tipo { get; set; }
+    }
+    [System.Xml.Serialization.XmlType(Namespace = "http://tempuri.org")]
+    public partial class tcIdentificacaoTomador
+    {
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Tinus.Resources.Class.tcCpfCnpj CpfCnpj { get; set; }
+    }
+    [System.Xml.Serialization.XmlType(Namespace = "http://tempuri.org")]
+    public partial class tcInfRps
+    {
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Tinus.Resources.Class.tcIdentificacaoRps IdentificacaoRps { get; set; }
+        public global::System.DateTime DataEmissao { get; set; }
+        public sbyte NaturezaOperacao { get; set; }
+        public sbyte RegimeEspecialTributacao { get; set; }
+        public sbyte OptanteSimplesNacional { get; set; }
+        public sbyte IncentivadorCultural { get; set; }
+        public sbyte Status { get; set; }
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Tinus.Resources.Class.tcDadosServico Servico { get; set; }
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Tinus.Resources.Class.tcIdentificacaoPrestador Prestador { get; set; }
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Tinus.Resources.Class.tcDadosTomador Tomador { get; set; }
+        [System.Xml.Serialization.XmlAttribute]
+        public string id { get; set; }
+    }
+    [System.Xml.Serialization.XmlType(Namespace = "http://tempuri.org")]
+    public partial class tcLoteRps
+    {
+        public string NumeroLote { get; set; }
+        public string Cnpj { get; set; }
+        public string InscricaoMunicipal { get; set; }
+        public int QuantidadeRps { get; set; }
+        [System.Xml.Serialization.XmlArrayItem("Rps", IsNullable = false)]
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Tinus.Resources.Class.tcRps[] ListaRps { get; set; }
+        [System.Xml.Serialization.XmlAttribute]
+        public string id { get; set; }
+    }
+    [System.Xml.Serialization.XmlType(Namespace = "http://tempuri.org")]
+    public partial class tcRps
+    {
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Tinus.Resources.Class.tcInfRps InfRps { get; set; }
+        [System.Xml.Serialization.XmlElement(Namespace = "http://www.w3.org/2000/09/xmldsig#")]
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Tinus.Resources.Class.SignatureType Signature { get; set; }
+    }
+    [System.Xml.Serialization.XmlType(Namespace = "http://tempuri.org")]
+    public partial class tcValores
+    {
+        public decimal ValorServicos { get; set; }
+        public decimal ValorIr { get; set; }
+        public sbyte IssRetido { get; set; }
+        public decimal ValorIss { get; set; }
+        public decimal BaseCalculo { get; set; }
+        public decimal Aliquota { get; set; }
+        public decimal ValorLiquidoNfse { get; set; }
+    }
+}

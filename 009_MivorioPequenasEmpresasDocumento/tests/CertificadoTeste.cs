@@ -1,0 +1,48 @@
+using System;
+using System.IO;
+using System.Security.Cryptography.X509Certificates;
+using Org.BouncyCastle.Asn1.X509;
+using Org.BouncyCastle.Crypto.Generators;
+using Org.BouncyCastle.Crypto.Operators;
+using Org.BouncyCastle.Crypto;
+using Org.BouncyCastle.Math;
+using Org.BouncyCastle.Pkcs;
+using Org.BouncyCastle.Security;
+using Org.BouncyCastle.X509;
+
+namespace MivorioPequenasEmpresasDocumento.Tests
+{
+    /// <summary>Certificado A1 autoassinado, feito uma vez por execução, para assinar os documentos.</summary>
+    internal static class CertificadoTeste
+    {
+        private static readonly Lazy<X509Certificate2> certificado = new Lazy<X509Certificate2>(Criar);
+
+        public static X509Certificate2 Certificado => certificado.Value;
+
+        private static X509Certificate2 Criar()
+        {
+            var random = new SecureRandom();
+            var geradorChaves = new RsaKeyPairGenerator();
+            geradorChaves.Init(new KeyGenerationParameters(random, 2048));
+            var chaves = geradorChaves.GenerateKeyPair();
+
+            var nome = new X509Name("CN=EMPRESA TESTE LTDA:11222333000181, O=Teste, C=BR");
+            var gerador = new X509V3CertificateGenerator();
+            gerador.SetSerialNumber(BigInteger.ProbablePrime(64, random));
+            gerador.SetIssuerDN(nome);
+            gerador.SetSubjectDN(nome);
+            gerador.SetNotBefore(DateTime.UtcNow.AddDays(-1));
+            gerador.SetNotAfter(DateTime.UtcNow.AddYears(1));
+            gerador.SetPublicKey(chaves.Public);
+            var bc = gerador.Generate(new Asn1SignatureFactory("SHA256WITHRSA", chaves.Private, random));
+
+            var store = new Pkcs12StoreBuilder().Build();
+            store.SetKeyEntry("teste", new AsymmetricKeyEntry(chaves.Private), new[] { new X509CertificateEntry(bc) });
+            using (var pfx = new MemoryStream())
+            {
+                store.Save(pfx, "1234".ToCharArray(), random);
+                return new X509Certificate2(pfx.ToArray(), "1234", X509KeyStorageFlags.Exportable);
+            }
+        }
+    }
+}
