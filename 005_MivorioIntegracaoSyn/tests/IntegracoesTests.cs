@@ -23,6 +23,7 @@ using Pdv = Mivorio.IntegracaoSyn.Entidades.Lancamentos.Pdv;
 using PlanoConta = Mivorio.IntegracaoSyn.Entidades.Lancamentos.PlanoConta;
 using Receber = Mivorio.IntegracaoSyn.Entidades.Lancamentos.Duplicata.Receber;
 using Saida = Mivorio.IntegracaoSyn.Entidades.Lancamentos.Saida;
+using TipoPagamento = Mivorio.IntegracaoSyn.Entidades.Enumeradores.TipoPagamento;
 
 namespace MivorioIntegracaoSyn.Tests
 {

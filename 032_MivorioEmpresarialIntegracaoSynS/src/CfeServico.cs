@@ -82,5 +82,12 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos
             new GeracaoLogIntegracaoSynServico<Mivorio.IntegracaoSyn.Entidades.Lancamentos.NfceCfe.Lancamento>(filtros, _tipoIntegracao).GerarLogIntegracaoSyn(ref lancamentos);
             return lancamentos;
         }
-    }
+
+        /// <summary>The items sold in the given sales.</summary>
+        private System.Collections.Generic.List<Material> BuscarProdutos(System.Collections.Generic.List<int> codigosPdv) =>
+            (from item in _contexto.LancamentoPdvItens
+             join material in _contexto.Materiais on item.CodigoMaterial equals material.Codigo
+             where codigosPdv.Contains(item.CodigoPdv)
+             select material).Distinct().ToList();
+}
 }

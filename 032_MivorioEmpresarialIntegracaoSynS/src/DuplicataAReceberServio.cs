@@ -1,3 +1,4 @@
+using System.Collections.Generic;
 using LinqKit;
 using Mivorio.Empresarial.BD;
 using Mivorio.Empresarial.BD.Enumeradores;
@@ -25,7 +26,7 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos
         /// </summary>
         private ExpressionStarter<TituloReceber> GeradorFiltros(FiltrosIntegracao filtros)
         {
-            ExpressionStarter<TituloReceber> predicate = PredicateBuilder.New<TituloReceber>(null);
+            ExpressionStarter<TituloReceber> predicate = PredicateBuilder.New<TituloReceber>();
             predicate = predicate.And(x => x.CodigoEmpresa == filtros.CodigoEmpresa);
             predicate = predicate.And(x => x.CodigoFilial == filtros.CodigoFilial);
 
@@ -66,5 +67,23 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos
             new GeracaoLogIntegracaoSynServico<Lancamento>(filtros, _tipoIntegracao).GerarLogIntegracaoSyn(ref entrada);
             return entrada;
         }
-    }
+
+        /// <summary>
+        /// The receivable bills of the filters with a receipt in the period, once per receipt; a bill
+        /// already integrated (its log row has the Syn id) is left out unless ReintegrarLancamentos is set.
+        /// </summary>
+        private List<TituloReceber> BuscarNotas(FiltrosIntegracao filtros)
+        {
+            return (from duplicatas in _contexto.ObterTabela<TituloReceber>().Where(GeradorFiltros(filtros))
+                    join duplicataBaixa in _contexto.ObterTabela<TituloReceberBaixa>() on duplicatas.Codigo equals duplicataBaixa.CodigoLancamento
+                    join synLogIntegracao in _contexto.LogsIntegracoesSyn.Where(log => log.DescricaoOrigemTabela == "TBL_FINANCEIRO_TITULOS_ARECEBER")
+                    on (long?)duplicatas.Codigo equals synLogIntegracao.CodigoLancamento into synLogJoin
+                    from synLog in synLogJoin.DefaultIfEmpty()
+                    where (filtros.ReintegrarLancamentos || synLog == null || !synLog.IdIntegracaoSyn.HasValue)
+                          && duplicataBaixa.DataPagamento >= filtros.DataEmissaoInicial
+                          && duplicataBaixa.DataPagamento < filtros.DataEmissaoFinal
+                    select duplicatas)
+                .ToList();
+        }
+}
 }

@@ -95,5 +95,19 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos
 
             return segmentoReturn;
         }
-    }
+
+        /// <summary>
+        /// The accounting entries of the filters whose origin is one of the service's origins, in
+        /// entry order.
+        /// </summary>
+        private List<LancamentoContabil> BuscarNotas(FiltrosIntegracao filtros)
+        {
+            return _contexto.LancamentoContabil
+                .Where(GeradorFiltros(filtros))
+                .Where(x => _origemContabil.Contains(x.Origem))
+                .OrderBy(x => x.CodigoLancamento)
+                .ThenBy(x => x.Codigo)
+                .ToList();
+        }
+}
 }

@@ -47,7 +47,7 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos
             )
             .SelectMany(
                 x => x.synLogJoin.DefaultIfEmpty(),
-                (x, synLog) => new { x, synLog }
+                (x, synLog) => new { x = x.x, synLog }
             )
             .Where(x => 
                 (filtros.ReintegrarLancamentos || x.synLog == null 
@@ -104,5 +104,12 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos
 
             return lancamentos;
         }
-    }
+
+        /// <summary>The items sold in the given sales.</summary>
+        private List<Material> BuscarProdutos(List<int> codigosPdv) =>
+            (from item in _contexto.LancamentoPdvItens
+             join material in _contexto.Materiais on item.CodigoMaterial equals material.Codigo
+             where codigosPdv.Contains(item.CodigoPdv)
+             select material).Distinct().ToList();
+}
 }

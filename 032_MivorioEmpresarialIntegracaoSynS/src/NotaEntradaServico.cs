@@ -46,7 +46,7 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos
                 })
                 .Join(_contexto.NaturezasMateriais, x => x.itens.CodigoCme, naturezas => naturezas.Codigo, (x, naturezas) => new
                 {
-                    x,
+                    x, x.notaCompra,
                     naturezas
                 })
                 .GroupJoin(_contexto.LogsIntegracoesSyn.Where(log => log.DescricaoOrigemTabela == "TBL_COMPRAS_NOTAFISCAL_ENTRADA"),
@@ -112,5 +112,12 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos
 
             return lancamento;
         }
-    }
+
+        /// <summary>The items of the given invoices.</summary>
+        private List<Material> BuscarProdutos(List<int> codigosNotas) =>
+            (from item in _contexto.NotaCompraItens
+             join material in _contexto.Materiais on item.CodigoMaterial equals material.Codigo
+             where codigosNotas.Contains(item.CodigoEntrada)
+             select material).Distinct().ToList();
+}
 }

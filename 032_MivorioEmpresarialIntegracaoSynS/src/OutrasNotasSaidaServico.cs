@@ -119,5 +119,12 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos
 
             return lancamento;
         }
-    }
+
+        /// <summary>The items of the given notes.</summary>
+        private List<Material> BuscarProdutos(List<int> codigosNotas) =>
+            (from item in _contexto.OutrasNotasItens
+             join material in _contexto.Materiais on item.CodigoProduto equals material.Codigo
+             where codigosNotas.Contains(item.CodigoNota)
+             select material).Distinct().ToList();
+}
 }

@@ -103,4 +103,11 @@ public partial class PdvServico : ServicoBase<LancamentoFiscalIntegracao, Lancam
 
         return dadosIntegracao;
     }
+
+    /// <summary>The items sold in the given sales.</summary>
+    private List<Material> BuscarProdutos(List<int> codigosPdv) =>
+        (from item in _contexto.LancamentoPdvItens
+         join material in _contexto.Materiais on item.CodigoMaterial equals material.Codigo
+         where codigosPdv.Contains(item.CodigoPdv)
+         select material).Distinct().ToList();
 }

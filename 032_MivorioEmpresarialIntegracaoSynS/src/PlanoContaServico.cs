@@ -1,3 +1,4 @@
+using System.Collections.Generic;
 using System;
 using System.Linq;
 using Mivorio.Empresarial.BD;
@@ -48,5 +49,11 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos
             logService.GerarLogIntegracaoSyn(ref lancamento);
             return lancamento;
         }
-    }
+
+        /// <summary>The chart of accounts of the filters' company.</summary>
+        private List<PlanoConta> BuscarPlanoContas(FiltrosIntegracao filtros)
+        {
+            return _contexto.PlanoContas.Where(x => x.CodigoEmpresa == filtros.CodigoEmpresa).ToList();
+        }
+}
 }

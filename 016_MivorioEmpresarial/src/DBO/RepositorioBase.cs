@@ -27,7 +27,7 @@ namespace Mivorio.Empresarial.DBO
             _opcoes = opcoes;
         }
 
-        protected BancoContextoBase AbrirContexto()
+        protected internal BancoContextoBase AbrirContexto()
         {
             return new BancoContextoBase(_opcoes ?? ConfiguracaoConexao.ObterOpcoes());
         }

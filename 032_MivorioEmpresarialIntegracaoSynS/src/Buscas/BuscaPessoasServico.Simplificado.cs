@@ -1,3 +1,5 @@
+using System.Linq;
+using System.Collections.Generic;
 using System;
 using System.Text.RegularExpressions;
 using Mivorio.Empresarial.BD;
@@ -58,4 +60,22 @@ public partial class BuscaPessoasServico
     /// Throws on null, because ToString is called on the value.
     /// </summary>
     private string FiltrarApenasNumeros<T>(T dado) => new Regex("[^0-9]").Replace(dado.ToString(), "");
+
+    /// <summary>
+    /// The people of the given registrations, each with its city and federal activity.
+    /// </summary>
+    public List<Pessoa> Buscar(List<int> codigos)
+    {
+        var codigosDistintos = codigos.Distinct().ToList();
+
+        return (from entidade in _contexto.Entidades
+                from cidade in _contexto.ObterTabela<Cidade>().Where(x => x.Codigo == entidade.CodigoCidade).DefaultIfEmpty()
+                from atividadeFederal in _contexto.ObterTabela<AtividadeFederal>().Where(x => x.Codigo == entidade.CodigoAtividadeFederal).DefaultIfEmpty()
+                where codigosDistintos.Contains(entidade.Codigo)
+                orderby entidade.Codigo
+                select new { entidade, cidade, atividadeFederal })
+            .ToList()
+            .Select(x => Criar(x.entidade, x.cidade ?? new Cidade(), x.atividadeFederal))
+            .ToList();
+    }
 }

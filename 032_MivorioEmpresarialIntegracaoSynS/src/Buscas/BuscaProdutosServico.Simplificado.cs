@@ -1,3 +1,5 @@
+using System.Linq;
+using System.Collections.Generic;
 using System;
 using System.Text.RegularExpressions;
 using Mivorio.Empresarial.BD;
@@ -103,4 +105,22 @@ public partial class BuscaProdutosServico
     }
 
     private string FiltrarApenasNumeros<T>(T dado) => new Regex("[^0-9]").Replace(dado.ToString(), "");
+
+    /// <summary>
+    /// The products of the given items, each with its unit and group, for the branch.
+    /// </summary>
+    public List<Produto> Buscar(List<int> codigos, Entidade filial)
+    {
+        var codigosDistintos = codigos.Distinct().ToList();
+
+        return (from material in _contexto.Materiais
+                join materialUnidade in _contexto.ObterTabela<MaterialUnidade>() on material.CodigoUnidade equals materialUnidade.Codigo
+                join grupo in _contexto.ObterTabela<Grupo>() on material.CodigoGrupo equals grupo.Codigo
+                where codigosDistintos.Contains(material.Codigo)
+                orderby material.Codigo
+                select new { material, materialUnidade, grupo })
+            .ToList()
+            .Select(x => CriarProduto(x.material, x.materialUnidade, x.grupo, filial))
+            .ToList();
+    }
 }

@@ -48,7 +48,8 @@ namespace Mivorio.IntegracaoSyn.Entidades.Enumeradores
     public enum StatusRequisicao
     {
         Falha = 0,
-        Sucesso = 1
+        Sucesso = 1,
+        Erro = Falha
     }
 
     /// <summary>
@@ -132,7 +133,8 @@ namespace Mivorio.IntegracaoSyn.Entidades.Enumeradores
     public enum TipoImposto
     {
         Icms = 1,
-        Iss = 2
+        Iss = 2,
+        Normal = Icms, Imposto = Icms, SAIDA_ENTRADA = Icms, Fatura = Icms, ISS = Iss, ImpostoRetido = Iss, RetidoSt = Iss, Aberto = Iss
     }
 
     public enum TipoInscricaoFederal
@@ -150,6 +152,7 @@ namespace Mivorio.IntegracaoSyn.Entidades.Enumeradores
     {
         AVista = 0,
         APrazo = 1,
-        SemPagamento = 9
+        SemPagamento = 9,
+        Vista = AVista, A_Vista = AVista, A_prazo = APrazo, Sem_Pagamento = SemPagamento
     }
 }

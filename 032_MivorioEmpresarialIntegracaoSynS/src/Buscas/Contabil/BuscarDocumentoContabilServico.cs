@@ -9,6 +9,7 @@ using Mivorio.Empresarial.Entities.Financeiro.Enumeradores;
 using Mivorio.IntegracaoSyn.Entidades.Lancamentos.Contabil;
 
 namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.Contabil {
+    using PlanoConta = Mivorio.Empresarial.BD.Tabelas.PlanoConta;
     public partial class BuscarDocumentoContabilServico {
         /// <summary>
         /// Built once per credit/debit account pair: both accounts are looked up in the
@@ -186,5 +187,19 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.Contabil {
                             .Select(h => Criar(h.lancamento, h.historicoContabil, filial, historicoComplemento, origemLancamento))
                             .ToList();
         }
-    }
+
+        /// <summary>
+        /// The history data of the entry: its history's settings with the entry's texts and the name
+        /// of its entity; null when the entry or its history does not exist.
+        /// </summary>
+        private HistoricoComplementoDados BuscarHistoricoComplemento(int codigo) {
+            var dados = (from lancamento in _contexto.LancamentoContabil
+                         join historico in _contexto.HistoricoContabil on lancamento.CodigoHistorico equals historico.Codigo
+                         from cliente in _contexto.Entidades.Where(x => x.Codigo == lancamento.CodigoEntidade).DefaultIfEmpty()
+                         where lancamento.Codigo == codigo
+                         select new { lancamento, historico, cliente }).FirstOrDefault();
+
+            return dados == null ? null : PopularHistorico(dados.lancamento, dados.historico, dados.cliente ?? new Entidade());
+        }
+}
 }

@@ -78,5 +78,20 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.Contabil {
             return origem.First() == OrigemContabilizacao.ManutencaoCheques ? new List<int> {3,14} : new List<int> {4,15};
         }
 
-    }
+        /// <summary>
+        /// The cost centre split of the entry's instalment, for the origin of the entry (and, for a
+        /// settlement, the origins of the settled bill).
+        /// </summary>
+        public List<DocumentoGerencial> Buscar(long codigoLancamento, int parcela, List<OrigemContabilizacao> origem) {
+            var origens = new List<int> { ObterOrigemDesdobramento(origem) };
+            if (ValidarOrigem(origem) == "1")
+                origens.AddRange(ObterOrigemDesdobramentoAPagarAReceber(origem));
+
+            return _contexto.ObterTabela<CustosDesdobrados>()
+                            .Where(x => x.Codigo == codigoLancamento && x.NumeroParcela == parcela && origens.Contains(x.CodigoOrigem))
+                            .ToList()
+                            .Select(x => Criar(x, origem))
+                            .ToList();
+        }
+}
 }

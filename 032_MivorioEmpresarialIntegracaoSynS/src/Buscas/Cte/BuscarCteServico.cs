@@ -1,3 +1,4 @@
+using System.Linq;
 using System.Collections.Generic;
 using Mivorio.Empresarial.BD;
 using Mivorio.Empresarial.BD.Tabelas;
@@ -54,7 +55,7 @@ public class BuscarCteServico
             ContribuinteCms = RetornoTipoContribuinte(entidadeDocumento, entidadeClassificacao),
             EminenteDocumentoFiscal = "P",
             FinalidadeOperacao = entidadeClassificacao != null ? entidadeClassificacao.NumeroClassificacao : 0,
-            TipoPagamento = formaPagamento.TipoPagamento,
+            TipoPagamento = (Mivorio.IntegracaoSyn.Entidades.Enumeradores.TipoPagamento)formaPagamento.TipoPagamento,
             MeioPagamento = formaPagamento.NumeroFormaPagamentoNfe,
             CodigoSituacaoDocumentoFiscal = VerificarSituacaoDocumento(cteLancamento.CodigoStatusCte, cteLancamento.CodigoStatusCteRetorno.GetValueOrDefault()),
             Cancelado = cteLancamento.CodigoStatusCte == EStatusLancamento.Cancelado,
@@ -108,5 +109,25 @@ public class BuscarCteServico
             tipo = "1";
 
         return tipo;
+    }
+
+    /// <summary>
+    /// The fiscal document of the CT-e: with its recipient and the recipient's classification, its
+    /// payment form, its cities of origin and destination and its series.
+    /// </summary>
+    public List<DocumentoFiscal> Buscar(int codigo, Entidade filial)
+    {
+        return (from cte in _contexto.CTETransporteConhecimentoFrete
+                join entidade in _contexto.Entidades on cte.CodigoDestinatario equals entidade.Codigo
+                from classificacao in _contexto.ObterTabela<EntidadeClassificacao>().Where(x => x.Codigo == entidade.CodigoClassificacao).DefaultIfEmpty()
+                from formaPagamento in _contexto.ObterTabela<FormaPagamento>().Where(x => x.Codigo == cte.CodigoFormaPagamento).DefaultIfEmpty()
+                from cidadeOrigem in _contexto.ObterTabela<Cidade>().Where(x => x.Codigo == cte.CodigoCidadeOrigem).DefaultIfEmpty()
+                from cidadeDestino in _contexto.ObterTabela<Cidade>().Where(x => x.Codigo == cte.CodigoCidadeDestino).DefaultIfEmpty()
+                join serie in _contexto.Series on cte.CodigoSerieNF equals serie.Codigo
+                where cte.Codigo == codigo
+                select new { cte, entidade, classificacao, formaPagamento, cidadeOrigem, cidadeDestino, serie })
+            .ToList()
+            .Select(x => CriarDocumentoFiscal(x.cte, x.entidade, x.classificacao, x.formaPagamento ?? new FormaPagamento(), x.cidadeOrigem ?? new Cidade(), x.cidadeDestino ?? new Cidade(), x.serie, filial))
+            .ToList();
     }
 }

@@ -1,3 +1,5 @@
+using System.Linq;
+using System.Collections.Generic;
 using System.Text.RegularExpressions;
 using Mivorio.Empresarial.BD;
 using Mivorio.Empresarial.BD.Tabelas;
@@ -60,5 +62,19 @@ public class BuscarDetalhamentoItensServico
             ValorSeguro = cteLancamento.ValorSeguro,
             IndicadorNaturezaFrete = (IndicadorNaturezaFrete?)cteLancamento.CodigoFrete
         };
+    }
+
+    /// <summary>The item line of the CT-e: the transport service item with the CT-e's nature and series.</summary>
+    public List<DetalhamentoProduto> Buscar(int codigo, int codigoServico)
+    {
+        return (from cte in _contexto.CTETransporteConhecimentoFrete
+                join natureza in _contexto.NaturezasMateriais on cte.CodigoCme equals natureza.Codigo
+                join serie in _contexto.Series on cte.CodigoSerieNF equals serie.Codigo
+                from item in _contexto.Materiais.Where(x => x.Codigo == codigoServico)
+                where cte.Codigo == codigo
+                select new { cte, item, natureza, serie })
+            .ToList()
+            .Select(x => Criar(x.cte, x.item, x.natureza, x.serie))
+            .ToList();
     }
 }

@@ -1,3 +1,5 @@
+using System.Linq;
+using System.Collections.Generic;
 using System.Text.RegularExpressions;
 using Mivorio.Empresarial.BD;
 using Mivorio.Empresarial.BD.Tabelas;
@@ -40,5 +42,18 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.Cte
                 TipoCreditoCofins = material.CodigoTabelaSpedtipoCreditoPisCofins == null ? natureza.CodigoTabelaSpedTipoCreditoPisCofins : material.CodigoTabelaSpedtipoCreditoPisCofins,
             };
         }
-    }
+
+        /// <summary>The PIS/COFINS line of the CT-e, for the transport service item and the CT-e's nature.</summary>
+        public List<ImpostoFederal> Buscar(int codigo, int codigoServico)
+        {
+            return (from cte in _contexto.CTETransporteConhecimentoFrete
+                    join natureza in _contexto.NaturezasMateriais on cte.CodigoCme equals natureza.Codigo
+                    from material in _contexto.Materiais.Where(x => x.Codigo == codigoServico)
+                    where cte.Codigo == codigo
+                    select new { cte, material, natureza })
+                .ToList()
+                .Select(x => Criar(x.cte, x.material, x.natureza))
+                .ToList();
+        }
+}
 }

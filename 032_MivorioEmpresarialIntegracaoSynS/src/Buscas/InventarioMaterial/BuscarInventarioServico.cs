@@ -1,3 +1,5 @@
+using Mivorio.Empresarial.IntegracaoSyn.Entidades;
+using System.Collections.Generic;
 using Mivorio.Empresarial.BD;
 using Mivorio.Empresarial.BD.Tabelas;
 using Mivorio.Empresarial.BD.Tabelas.GerenciadorEmpresa;
@@ -45,5 +47,35 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.InventarioMaterial
             return _contexto.ConfiguracoesExportacaoContabil.Where(configuracao => configuracao.Codigo == codigoEmpresa)
                 .FirstOrDefault();
         }
-    }
+
+        /// <summary>
+        /// The stock of the filters' branch, item by item, valued at the item's last average cost up
+        /// to the end of the period, dated at the start of the period. Items with no stock or no cost
+        /// are left out. The reason of the inventory comes from the company's export settings.
+        /// </summary>
+        public List<Inventario> Buscar(FiltrosIntegracao filtros, Entidade entidadeFilial)
+        {
+            var configuracao = BuscarConfiguracoesExportacao(filtros.CodigoEmpresa);
+
+            var estoques = (from estoque in _contexto.ObterTabela<DadosMaterialEstoque>()
+                            join material in _contexto.Materiais on estoque.CodigoMaterial equals material.Codigo
+                            where estoque.CodigoFilial == filtros.CodigoFilial && estoque.NumeroEstoqueDisponivel != 0
+                            orderby material.Codigo
+                            select new { estoque, material }).ToList();
+
+            var inventarios = new List<Inventario>();
+            foreach (var item in estoques)
+            {
+                var kardex = _contexto.ObterTabela<MaterialKardexCusto>()
+                    .Where(x => x.CodigoMaterial == item.material.Codigo && x.CodigoFilial == filtros.CodigoFilial && x.DataMovimento < filtros.DataEmissaoFinal)
+                    .OrderByDescending(x => x.DataMovimento)
+                    .FirstOrDefault();
+
+                if (kardex != null)
+                    inventarios.Add(PopularInventario(item.estoque, kardex, item.material, entidadeFilial, filtros.DataEmissaoInicial, configuracao?.CodigoMotivoInventario ?? 0));
+            }
+
+            return inventarios;
+        }
+}
 }

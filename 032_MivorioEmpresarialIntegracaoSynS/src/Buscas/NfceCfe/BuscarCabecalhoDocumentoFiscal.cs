@@ -192,5 +192,24 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.NfceCfe
 
             return "0";
         }
-    }
+
+        /// <summary>
+        /// The header of the sale's receipt: with its printer, the printer's series (SAT or NFC-e), its
+        /// customer and the customer's classification, and its payment form.
+        /// </summary>
+        public List<CabecalhoDocumentoFiscal> Buscar(int codigo, Entidade entidadeFilial)
+        {
+            return (from pdv in _contexto.LancamentoPdv
+                    join impressora in _contexto.ImpressorasFiscais on pdv.CodigoImpressora equals impressora.Codigo
+                    from serie in _contexto.Series.Where(x => x.Codigo == (impressora.SatCfe ? impressora.CodigoSerieSatCfe : impressora.CodigoSerieNfce)).DefaultIfEmpty()
+                    from cliente in _contexto.Entidades.Where(x => x.Codigo == pdv.CodigoCliente).DefaultIfEmpty()
+                    from classificacao in _contexto.ObterTabela<EntidadeClassificacao>().Where(x => x.Codigo == cliente.CodigoClassificacao).DefaultIfEmpty()
+                    from formaPagamento in _contexto.ObterTabela<FormaPagamento>().Where(x => x.Codigo == pdv.CodigoFormaPagamento).DefaultIfEmpty()
+                    where pdv.CodigoPdv == codigo
+                    select new { pdv, serie, impressora, classificacao, cliente, formaPagamento })
+                .ToList()
+                .Select(x => PopularCabecalho(x.pdv, x.serie, x.impressora, x.classificacao, x.cliente ?? new Entidade(), x.formaPagamento ?? new FormaPagamento(), entidadeFilial))
+                .ToList();
+        }
+}
 }

@@ -1,3 +1,5 @@
+using System.Linq;
+using System.Collections.Generic;
 using Mivorio.Empresarial.BD;
 using Mivorio.Empresarial.BD.Tabelas;
 using Mivorio.IntegracaoSyn.Entidades.Lancamentos.Base;
@@ -29,5 +31,19 @@ public class BuscarDuplicataAReceberParcelaServico
             DataVencimento = parcela.DataVencimento,
             ValorParcela = parcela.Valor
         };
+    }
+
+    /// <summary>The instalments of the receivable the sale generated.</summary>
+    public List<DuplicataParcelaSegmento> Buscar(int codigo)
+    {
+        return (from lancamentoPdv in _contexto.LancamentoPdv
+                join titulo in _contexto.ObterTabela<TituloReceber>() on (int?)lancamentoPdv.CodigoPdv equals titulo.CodigoPdv
+                join parcela in _contexto.ObterTabela<TituloReceberParcela>() on titulo.Codigo equals parcela.CodigoTituloReceber
+                where lancamentoPdv.CodigoPdv == codigo
+                orderby parcela.NumeroParcela
+                select new { lancamentoPdv, parcela })
+            .ToList()
+            .Select(x => PopularDuplicatasParcelasAPagar(x.lancamentoPdv, x.parcela))
+            .ToList();
     }
 }

@@ -1,3 +1,5 @@
+using System.Linq;
+using System.Collections.Generic;
 using System;
 using System.Text.RegularExpressions;
 using Mivorio.Empresarial.BD;
@@ -48,4 +50,17 @@ public class BuscarImpostoFederalServico
         return imposto;
     }
 
+    /// <summary>The PIS/COFINS line of each item of the sale, with its item and nature.</summary>
+    public List<ImpostoFederal> Buscar(int codigo)
+    {
+        return (from lancamento in _contexto.LancamentoPdvItens
+                join material in _contexto.Materiais on lancamento.CodigoMaterial equals material.Codigo
+                join cme in _contexto.NaturezasMateriais on lancamento.CodigoCme equals cme.Codigo
+                where lancamento.CodigoPdv == codigo
+                orderby lancamento.SequenciaItem
+                select new { lancamento, material, cme })
+            .ToList()
+            .Select(x => Criar(x.lancamento, x.material, x.cme))
+            .ToList();
+    }
 }

@@ -164,5 +164,19 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.NotaEntrada
 
             return seguroRateado;
         }
-    }
+
+        /// <summary>One line per valid item of the invoice, with its item, nature and withheld taxes.</summary>
+        public List<DetalhamentoProduto> Buscar(NotaCompra nota, List<NotaCompraItens> itensValidos)
+        {
+            var codigosMateriais = itensValidos.Select(x => x.CodigoMaterial).Distinct().ToList();
+            var materiais = _contexto.Materiais.Where(x => codigosMateriais.Contains(x.Codigo)).ToList();
+            var formaPagamento = _contexto.ObterTabela<FormaPagamento>().FirstOrDefault(x => x.Codigo == nota.CodigoFormaPagamento) ?? new FormaPagamento();
+            var retidos = _contexto.ObterTabela<NotaCompraItensRetido>().Where(x => x.CodigoEntrada == nota.Codigo).ToList();
+            var empresa = _contexto.Empresas.First(x => x.Codigo == nota.CodigoEmpresa);
+
+            return itensValidos
+                .Select(x => Criar(nota, formaPagamento, x, materiais.First(m => m.Codigo == x.CodigoMaterial), x.NaturezaMaterial, retidos.FirstOrDefault(r => r.CodigoItem == x.Codigo), empresa, itensValidos))
+                .ToList();
+        }
+}
 }

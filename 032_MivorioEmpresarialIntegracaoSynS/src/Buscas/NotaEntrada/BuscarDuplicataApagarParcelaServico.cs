@@ -1,3 +1,5 @@
+using System.Linq;
+using System.Collections.Generic;
 using Mivorio.Empresarial.BD;
 using Mivorio.Empresarial.BD.Tabelas;
 using Mivorio.IntegracaoSyn.Entidades.Lancamentos.Base;
@@ -31,5 +33,18 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.NotaEntrada
             };
             return duplicataParcelaSegmento;
         }
-    }
+
+        /// <summary>The instalments of the invoice.</summary>
+        public List<DuplicataParcelaSegmento> Buscar(int codigo)
+        {
+            return (from nota in _contexto.NotasCompras
+                    join parcela in _contexto.ObterTabela<NotaCompraParcela>() on nota.Codigo equals parcela.CodigoEntrada
+                    where nota.Codigo == codigo
+                    orderby parcela.NumeroParcela
+                    select new { nota, parcela })
+                .ToList()
+                .Select(x => CriarDuplicatasParcelasAPagar(x.nota, x.parcela))
+                .ToList();
+        }
+}
 }

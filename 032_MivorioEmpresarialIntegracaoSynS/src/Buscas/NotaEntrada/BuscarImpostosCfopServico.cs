@@ -8,6 +8,7 @@ using Mivorio.Empresarial.Entities.Empresa.Enum;
 using Mivorio.Empresarial.Utilitarios;
 using Mivorio.IntegracaoSyn.Entidades.Enumeradores;
 using Mivorio.IntegracaoSyn.Entidades.Lancamentos.Base;
+using TipoPagamento = Mivorio.Empresarial.BD.Enumeradores.TipoPagamento;
 
 namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.NotaEntrada
 {
@@ -142,5 +143,22 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.NotaEntrada
             // false.
             return Math.Round(isOutras ? isentas : outras, 2);
         }
-    }
+
+        /// <summary>
+        /// The taxes by CFOP of the invoice's valid items (with the supplier, the item's withheld
+        /// taxes and nature and the invoice's payment form), merged by CFOP and rate.
+        /// </summary>
+        public List<ImpostoCfop> Buscar(NotaCompra nota, List<NotaCompraItens> itensValidos)
+        {
+            var entidade = _contexto.Entidades.First(x => x.Codigo == nota.CodigoEntidade);
+            var formaPagamento = _contexto.ObterTabela<FormaPagamento>().FirstOrDefault(x => x.Codigo == nota.CodigoFormaPagamento) ?? new FormaPagamento();
+            var retidos = _contexto.ObterTabela<NotaCompraItensRetido>().Where(x => x.CodigoEntrada == nota.Codigo).ToList();
+
+            return itensValidos
+                .Select(x => Criar(x, entidade, nota, retidos.FirstOrDefault(r => r.CodigoItem == x.Codigo), formaPagamento, x.NaturezaMaterial, itensValidos))
+                .GroupBy(x => new { x.DescricaoCfop, x.AliquotaIcms })
+                .Select(x => PopularImpostoCfop(x.ToList()))
+                .ToList();
+        }
+}
 }

@@ -1,8 +1,11 @@
+using System.Linq;
+using System.Collections.Generic;
 using Mivorio.Empresarial.BD;
 using Mivorio.Empresarial.BD.Enumeradores;
 using Mivorio.Empresarial.BD.Tabelas;
 using Mivorio.IntegracaoSyn.Entidades.Enumeradores;
 using Mivorio.IntegracaoSyn.Entidades.Lancamentos.Base;
+using TipoPagamento = Mivorio.Empresarial.BD.Enumeradores.TipoPagamento;
 
 namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.NotaEntrada
 {
@@ -32,6 +35,19 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.NotaEntrada
             };
         }
 
-
-    }
+        /// <summary>The ICMS ST line of each item of the invoice whose nature is integrated into accounting.</summary>
+        public List<ImpostoEstadual> Buscar(int codigo)
+        {
+            return (from nota in _contexto.NotasCompras
+                    join item in _contexto.NotaCompraItens on nota.Codigo equals item.CodigoEntrada
+                    join natureza in _contexto.NaturezasMateriais on item.CodigoCme equals natureza.Codigo
+                    from formaPagamento in _contexto.ObterTabela<FormaPagamento>().Where(x => x.Codigo == nota.CodigoFormaPagamento).DefaultIfEmpty()
+                    where nota.Codigo == codigo && natureza.IntegrarContabilidade
+                    orderby item.Codigo
+                    select new { item, natureza, formaPagamento })
+                .ToList()
+                .Select(x => Criar(x.item, x.natureza, x.formaPagamento ?? new FormaPagamento()))
+                .ToList();
+        }
+}
 }

@@ -114,5 +114,25 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.NotaEntrada
                 VariacaoImpostoPis = imposto.OrderBy(x => x.VariacaoImpostoPis).LastOrDefault().VariacaoImpostoPis,
             };
         }
-    }
+
+        /// <summary>
+        /// The taxes withheld on the invoice's items, merged into one record; empty when none was
+        /// withheld.
+        /// </summary>
+        public List<ImpostoRetidoEntrada> Buscar(int codigo)
+        {
+            var retidos = (from nota in _contexto.NotasCompras
+                           join item in _contexto.NotaCompraItens on nota.Codigo equals item.CodigoEntrada
+                           join retido in _contexto.ObterTabela<NotaCompraItensRetido>() on new { item.CodigoEntrada, CodigoItem = item.Codigo } equals new { retido.CodigoEntrada, retido.CodigoItem }
+                           join natureza in _contexto.NaturezasMateriais on item.CodigoCme equals natureza.Codigo
+                           from formaPagamento in _contexto.ObterTabela<FormaPagamento>().Where(x => x.Codigo == nota.CodigoFormaPagamento).DefaultIfEmpty()
+                           where nota.Codigo == codigo
+                           select new { nota, retido, natureza, item, formaPagamento })
+                .ToList()
+                .Select(x => Criar(x.nota, x.retido, x.natureza, x.item, x.formaPagamento ?? new FormaPagamento()))
+                .ToList();
+
+            return retidos.Any() ? new List<ImpostoRetidoEntrada> { PopularImpostoRetido(retidos) } : new List<ImpostoRetidoEntrada>();
+        }
+}
 }

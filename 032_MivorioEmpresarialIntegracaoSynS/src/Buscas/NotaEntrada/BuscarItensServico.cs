@@ -1,14 +1,16 @@
+using System.Linq;
+using System.Collections.Generic;
 using System;
 using System.Text.RegularExpressions;
 using Mivorio.Empresarial.BD;
 using Mivorio.Empresarial.BD.Tabelas;
 using Mivorio.Empresarial.Entities.Empresa.Enum;
-using Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.Produto;
 using Mivorio.Empresarial.Repositorio.Repositorios.BandeiraPos;
 using Mivorio.Empresarial.Utilitarios;
 using Mivorio.IntegracaoSyn.Entidades.Enumeradores;
 using Mivorio.IntegracaoSyn.Entidades.Lancamentos.Base;
 using Mivorio.IntegracaoSyn.Entidades.Lancamentos.Entrada;
+using TipoPagamento = Mivorio.Empresarial.BD.Enumeradores.TipoPagamento;
 
 namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.NotaEntrada
 {
@@ -63,5 +65,18 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.NotaEntrada
             }
 
         }
-    }
+
+        /// <summary>The PIS/COFINS line of each valid item of the invoice.</summary>
+        public List<ImpostoFederal> Buscar(NotaCompra nota, List<NotaCompraItens> itensValidos)
+        {
+            var codigosMateriais = itensValidos.Select(x => x.CodigoMaterial).Distinct().ToList();
+            var materiais = _contexto.Materiais.Where(x => codigosMateriais.Contains(x.Codigo)).ToList();
+            var formaPagamento = _contexto.ObterTabela<FormaPagamento>().FirstOrDefault(x => x.Codigo == nota.CodigoFormaPagamento) ?? new FormaPagamento();
+            var empresa = _contexto.Empresas.First(x => x.Codigo == nota.CodigoEmpresa);
+
+            return itensValidos
+                .Select(x => Criar(x, materiais.First(m => m.Codigo == x.CodigoMaterial), x.NaturezaMaterial, formaPagamento, empresa))
+                .ToList();
+        }
+}
 }

@@ -107,5 +107,27 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.NotaEntrada
             // discounts.
             return Math.Round((notaCompra.ValorDesconto + itens.Sum(x => x.ValorDescontoItem)), 7);
         }
-    }
+
+        /// <summary>
+        /// The fiscal document of the purchase invoice: with its supplier and the supplier's
+        /// classification, its payment form, the supplier's and the branch's cities and the taxes
+        /// withheld on its items.
+        /// </summary>
+        public List<DocumentoFiscal> Buscar(int codigo, Entidade filial, List<NotaCompraItens> itensValidos)
+        {
+            var retidos = _contexto.ObterTabela<NotaCompraItensRetido>().Where(x => x.CodigoEntrada == codigo).ToList();
+
+            return (from nota in _contexto.NotasCompras
+                    join entidade in _contexto.Entidades on nota.CodigoEntidade equals entidade.Codigo
+                    from classificacao in _contexto.ObterTabela<EntidadeClassificacao>().Where(x => x.Codigo == entidade.CodigoClassificacao).DefaultIfEmpty()
+                    from formaPagamento in _contexto.ObterTabela<FormaPagamento>().Where(x => x.Codigo == nota.CodigoFormaPagamento).DefaultIfEmpty()
+                    from cidadeOrigem in _contexto.ObterTabela<Cidade>().Where(x => x.Codigo == entidade.CodigoCidade).DefaultIfEmpty()
+                    from cidadeDestino in _contexto.ObterTabela<Cidade>().Where(x => x.Codigo == filial.CodigoCidade).DefaultIfEmpty()
+                    where nota.Codigo == codigo
+                    select new { nota, entidade, classificacao, formaPagamento, cidadeOrigem, cidadeDestino })
+                .ToList()
+                .Select(x => CriarDocumentoFiscal(x.nota, retidos, x.entidade, x.formaPagamento ?? new FormaPagamento(), x.cidadeOrigem ?? new Cidade(), x.cidadeDestino ?? new Cidade(), filial, x.classificacao, itensValidos))
+                .ToList();
+        }
+}
 }

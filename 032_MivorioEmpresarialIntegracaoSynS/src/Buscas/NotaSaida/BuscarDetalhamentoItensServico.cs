@@ -217,5 +217,20 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.NotaSaida
             var posicao = itensValidos.FindIndex(x => x.Codigo == item.Codigo);
             return UtilitarioTexto.DistribuirProporcionalmente(nota.ValorOutras, itensValidos.Select(x => x.ValorTotal), true, 7)[posicao];
         }
-    }
+
+        /// <summary>
+        /// One line per valid item and per valid service of the invoice, each with its item and
+        /// nature; services also with the company's accounting export settings.
+        /// </summary>
+        public List<DetalhamentoProduto> Buscar(NotaFiscal nota, List<NotaFiscalItens> itensValidos, List<NotaFiscalServico> servicosValidos)
+        {
+            var codigosMateriais = itensValidos.Select(x => x.CodigoMaterial).Concat(servicosValidos.Select(x => x.CodigoServico)).Distinct().ToList();
+            var materiais = _contexto.Materiais.Where(x => codigosMateriais.Contains(x.Codigo)).ToList();
+            var configuracoes = _contexto.ConfiguracoesExportacaoContabil.FirstOrDefault(x => x.Codigo == nota.CodigoEmpresa) ?? new ConfiguracaoExportacaoContabil();
+
+            return itensValidos.Select(x => CriarItem(nota, x, materiais.First(m => m.Codigo == x.CodigoMaterial), x.NaturezaMaterial, itensValidos, servicosValidos))
+                .Concat(servicosValidos.Select(x => CriarServico(nota, materiais.First(m => m.Codigo == x.CodigoServico), x.NaturezaMaterial, x, itensValidos, servicosValidos, configuracoes)))
+                .ToList();
+        }
+}
 }

@@ -1,3 +1,5 @@
+using System.Linq;
+using System.Collections.Generic;
 using Mivorio.IntegracaoSyn.Entidades.Lancamentos.Base;
 using Mivorio.Empresarial.BD;
 using Mivorio.Empresarial.BD.Tabelas;
@@ -29,5 +31,18 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.NotaSaida
                 ValorParcela = parcela.ValorParcela
             };
         }
-    }
+
+        /// <summary>The instalments of the invoice.</summary>
+        public List<DuplicataParcelaSegmento> Buscar(int codigo)
+        {
+            return (from nota in _contexto.NotasSaida
+                    join parcela in _contexto.NotaSaidaParcela on nota.Codigo equals parcela.CodigoLancamento
+                    where nota.Codigo == codigo
+                    orderby parcela.NumeroParcela
+                    select new { nota, parcela })
+                .ToList()
+                .Select(x => CriarDuplicatasParcelasAPagar(x.nota, x.parcela))
+                .ToList();
+        }
+}
 }

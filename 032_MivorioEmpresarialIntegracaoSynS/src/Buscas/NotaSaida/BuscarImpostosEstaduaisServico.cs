@@ -1,3 +1,5 @@
+using System.Linq;
+using System.Collections.Generic;
 using Mivorio.Empresarial.BD;
 using Mivorio.Empresarial.BD.Enumeradores;
 using Mivorio.Empresarial.BD.Tabelas;
@@ -7,6 +9,7 @@ using System;
 using System.Text.RegularExpressions;
 using Mivorio.Empresarial.Repositorio.Compras;
 using UtilitarioTexto = Mivorio.Empresarial.Utilitarios.UtilitarioTexto;
+using TipoPagamento = Mivorio.Empresarial.BD.Enumeradores.TipoPagamento;
 
 namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.NotaSaida
 {
@@ -38,5 +41,20 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.NotaSaida
                 ValorIcmsSt = itens.ValorIcmsSt,
             };
         }
-    }
+
+        /// <summary>The ICMS ST line of each item of the invoice whose nature is integrated into accounting.</summary>
+        public List<ImpostoEstadual> Buscar(int codigo)
+        {
+            return (from nota in _contexto.NotasSaida
+                    join item in _contexto.NotasSaidaItem on nota.Codigo equals item.CodigoLancamento
+                    join natureza in _contexto.NaturezasMateriais on item.CodigoCme equals natureza.Codigo
+                    from formaPagamento in _contexto.ObterTabela<FormaPagamento>().Where(x => x.Codigo == nota.CodigoFormaPagamento).DefaultIfEmpty()
+                    where nota.Codigo == codigo && natureza.IntegrarContabilidade
+                    orderby item.CodigoItem
+                    select new { item, natureza, formaPagamento })
+                .ToList()
+                .Select(x => Criar(x.item, x.natureza, x.formaPagamento ?? new FormaPagamento()))
+                .ToList();
+        }
+}
 }

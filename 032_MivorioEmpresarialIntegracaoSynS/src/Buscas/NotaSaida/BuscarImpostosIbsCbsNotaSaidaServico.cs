@@ -1,3 +1,5 @@
+using System.Linq;
+using System.Collections.Generic;
 using Mivorio.Empresarial.BD;
 using Mivorio.Empresarial.BD.Tabelas;
 using Mivorio.Empresarial.Utilitarios;
@@ -62,5 +64,24 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.NotaSaida
                 ValorImpostoSeletivo = item.ValorImpostoSeletivo
             };
         }
-    }
+
+        /// <summary>
+        /// The IBS/CBS lines of the invoice's items whose nature is integrated into accounting, when
+        /// the company uses the tax reform schemas; null otherwise, so no line is written.
+        /// </summary>
+        public List<ImpostoIbsCbs> Buscar(int codigo, int codigoEmpresa)
+        {
+            if (!IsUtilizaReformaTributaria(codigoEmpresa))
+                return null;
+
+            return (from item in Contexto.NotasSaidaItem
+                    join natureza in Contexto.NaturezasMateriais on item.CodigoCme equals natureza.Codigo
+                    where item.CodigoLancamento == codigo && natureza.IntegrarContabilidade
+                    orderby item.CodigoItem
+                    select new { item, natureza })
+                .ToList()
+                .Select(x => Criar(x.item, x.natureza))
+                .ToList();
+        }
+}
 }

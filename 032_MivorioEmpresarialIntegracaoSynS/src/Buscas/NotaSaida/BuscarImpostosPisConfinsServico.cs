@@ -1,3 +1,5 @@
+using System.Linq;
+using System.Collections.Generic;
 using System.Text.RegularExpressions;
 using Mivorio.Empresarial.BD;
 using Mivorio.Empresarial.BD.Enumeradores;
@@ -73,5 +75,17 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.NotaSaida
                 TipoCreditoCofins = material.CodigoTabelaSpedtipoDeditoPisCofins == null ? natureza.CodigoTabelaSpedTipoDebitoPisCofins : material.CodigoTabelaSpedtipoDeditoPisCofins
             };
         }
-    }
+
+        /// <summary>The PIS/COFINS line of each valid item and service of the invoice.</summary>
+        public List<ImpostoFederal> Buscar(NotaFiscal nota, List<NotaFiscalItens> itensValidos, List<NotaFiscalServico> servicosValidos)
+        {
+            var codigosMateriais = itensValidos.Select(x => x.CodigoMaterial).Concat(servicosValidos.Select(x => x.CodigoServico)).Distinct().ToList();
+            var materiais = _contexto.Materiais.Where(x => codigosMateriais.Contains(x.Codigo)).ToList();
+            var formaPagamento = _contexto.ObterTabela<FormaPagamento>().FirstOrDefault(x => x.Codigo == nota.CodigoFormaPagamento) ?? new FormaPagamento();
+
+            return itensValidos.Select(x => CriarItem(x, materiais.First(m => m.Codigo == x.CodigoMaterial), x.NaturezaMaterial, formaPagamento))
+                .Concat(servicosValidos.Select(x => CriarServico(x, materiais.First(m => m.Codigo == x.CodigoServico), x.NaturezaMaterial, formaPagamento)))
+                .ToList();
+        }
+}
 }

@@ -114,5 +114,24 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.NotaSaida
                 DataPrevPisCofinsCsll = imposto.FirstOrDefault().DataPrevPisCofinsCsll
             };
         }
-    }
+
+        /// <summary>
+        /// The taxes withheld on the invoice's services, merged into one record with the customer and
+        /// the company's rates; empty when the invoice has no service.
+        /// </summary>
+        public List<ImpostoRetidoSaida> Buscar(int codigo)
+        {
+            var retidos = (from nota in _contexto.NotasSaida
+                           join servico in _contexto.NotasSaidaServico on nota.Codigo equals servico.CodigoLancamento
+                           join cliente in _contexto.Entidades on nota.CodigoEntidade equals cliente.Codigo
+                           from impostos in _contexto.ObterTabela<Imposto>().Where(x => x.Codigo == nota.CodigoEmpresa).DefaultIfEmpty()
+                           where nota.Codigo == codigo
+                           select new { nota, servico, cliente, impostos })
+                .ToList()
+                .Select(x => Criar(x.nota, x.servico, x.cliente, x.impostos ?? new Imposto()))
+                .ToList();
+
+            return retidos.Any() ? new List<ImpostoRetidoSaida> { PopularImpostoRetido(retidos) } : new List<ImpostoRetidoSaida>();
+        }
+}
 }

@@ -77,7 +77,7 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.NotaSaida
             // A missing classification counts as non-contributor and yields the
             // personal-consumption purpose.
             documentoFiscal.FinalidadeOperacao = entidadeClassificacao?.Contribuinte == true ? TipoFinalidadeOperacaoLancamento.NotaNormal : TipoFinalidadeOperacaoLancamento.NotaFuturaConsumoPessoal;
-            documentoFiscal.TipoPagamento = formaPagamento.TipoPagamento;
+            documentoFiscal.TipoPagamento = (Mivorio.IntegracaoSyn.Entidades.Enumeradores.TipoPagamento)formaPagamento.TipoPagamento;
             documentoFiscal.MeioPagamento = formaPagamento.NumeroFormaPagamentoNfe;
             documentoFiscal.CodigoSituacaoDocumentoFiscal = VerificarSituacaoDocumento(nota.Status, nota.CodigoStatusNfeRetorno ?? 0);
             documentoFiscal.Cancelado = nota.Status == EStatusLancamento.Cancelado;
@@ -257,5 +257,25 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.NotaSaida
             }
             return valorOutrasIpi;
         }
-    }
+
+        /// <summary>
+        /// The fiscal document of the invoice: with its customer and the customer's classification,
+        /// its payment form, the branch's and the customer's cities and its series.
+        /// </summary>
+        public List<DocumentoFiscal> Buscar(int codigo, Entidade filial, List<NotaFiscalItens> itensValidos, List<NotaFiscalServico> servicosValidos)
+        {
+            return (from nota in _contexto.NotasSaida
+                    join entidade in _contexto.Entidades on nota.CodigoEntidade equals entidade.Codigo
+                    from classificacao in _contexto.ObterTabela<EntidadeClassificacao>().Where(x => x.Codigo == entidade.CodigoClassificacao).DefaultIfEmpty()
+                    from formaPagamento in _contexto.ObterTabela<FormaPagamento>().Where(x => x.Codigo == nota.CodigoFormaPagamento).DefaultIfEmpty()
+                    from cidadeOrigem in _contexto.ObterTabela<Cidade>().Where(x => x.Codigo == filial.CodigoCidade).DefaultIfEmpty()
+                    from cidadeDestino in _contexto.ObterTabela<Cidade>().Where(x => x.Codigo == entidade.CodigoCidade).DefaultIfEmpty()
+                    from serie in _contexto.Series.Where(x => x.Codigo == nota.CodigoSerie).DefaultIfEmpty()
+                    where nota.Codigo == codigo
+                    select new { nota, entidade, classificacao, formaPagamento, cidadeOrigem, cidadeDestino, serie })
+                .ToList()
+                .Select(x => CriarDocumentoFiscal(x.nota, x.entidade, x.classificacao, x.formaPagamento ?? new FormaPagamento(), x.cidadeOrigem ?? new Cidade(), x.cidadeDestino ?? new Cidade(), x.serie ?? new SerieNota(), filial, itensValidos, servicosValidos))
+                .ToList();
+        }
+}
 }

@@ -1,3 +1,5 @@
+using System.Linq;
+using System.Collections.Generic;
 using System;
 using Mivorio.Empresarial.BD;
 using Mivorio.Empresarial.BD.HQLs;
@@ -26,5 +28,21 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.OutrasNotas {
                                        Percentual = custosDesdobrados?.NumeroPercentual
                                    };
         }
-    }
+
+        /// <summary>
+        /// The cost centres of the note: one per nature of its items integrated into accounting and
+        /// per cost centre split of the note (left out when the note has no split).
+        /// </summary>
+        public List<CentroCusto> Buscar(int codigo) {
+            return (from nota in _contexto.OutrasNotas
+                    join item in _contexto.OutrasNotasItens on nota.Codigo equals item.CodigoNota
+                    join natureza in _contexto.NaturezasMateriais on item.CodigoCme equals natureza.Codigo
+                    from custos in _contexto.ObterTabela<CustosDesdobrados>().Where(x => x.Codigo == nota.Codigo).DefaultIfEmpty()
+                    where nota.Codigo == codigo && natureza.IntegrarContabilidade
+                    select new { nota, custos, natureza })
+                .ToList()
+                .Select(x => Criar(x.nota, x.custos, x.natureza))
+                .ToList();
+        }
+}
 }

@@ -9,6 +9,7 @@ using Mivorio.IntegracaoSyn.Entidades.Enumeradores;
 using Mivorio.IntegracaoSyn.Entidades.Lancamentos;
 using Mivorio.IntegracaoSyn.Entidades.Lancamentos.Base;
 using IndicadorNaturezaFrete = Mivorio.IntegracaoSyn.Entidades.Enumeradores.IndicadorNaturezaFrete;
+using TipoPagamento = Mivorio.Empresarial.BD.Enumeradores.TipoPagamento;
 
 namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.OutrasNotas
 {
@@ -115,5 +116,18 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.OutrasNotas
             return UtilitarioTexto.DistribuirProporcionalmente(nota.ValorOutras, itensValidos.Select(x => x.ValorTotal),
                 true, 7)[index];
         }
-    }
+
+        /// <summary>One line per valid item of the note, with its item, nature and withheld taxes.</summary>
+        public List<DetalhamentoProduto> Buscar(OutrasNotasEmitidas nota, List<OutrasNotasItens> itensValidos)
+        {
+            var codigosMateriais = itensValidos.Select(x => x.CodigoProduto).Distinct().ToList();
+            var materiais = _contexto.Materiais.Where(x => codigosMateriais.Contains(x.Codigo)).ToList();
+            var formaPagamento = _contexto.ObterTabela<FormaPagamento>().FirstOrDefault(x => x.Codigo == nota.CodigoFormaPagamento) ?? new FormaPagamento();
+            var retidos = _contexto.ObterTabela<OutrasNotasItensRetidos>().Where(x => x.CodigoNota == nota.Codigo).ToList();
+
+            return itensValidos
+                .Select(x => Criar(nota, formaPagamento, x, materiais.First(m => m.Codigo == x.CodigoProduto), x.NaturezaMaterial, retidos.FirstOrDefault(r => r.CodigoItem == x.CodigoItem), itensValidos))
+                .ToList();
+        }
+}
 }

@@ -10,6 +10,7 @@ using System.Collections.Generic;
 using System.Linq;
 using System.Text.RegularExpressions;
 using Mivorio.IntegracaoSyn.Entidades.Enumeradores;
+using TipoPagamento = Mivorio.Empresarial.BD.Enumeradores.TipoPagamento;
 
 namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.OutrasNotas
 {
@@ -182,5 +183,25 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.OutrasNotas
 
             return Math.Round(valorContabil, 2);
         }
-    }
+
+        /// <summary>
+        /// The taxes by CFOP of the note's valid items (with each item's withheld taxes and nature,
+        /// the note's payment form and the company's settings), merged by CFOP and rate; isEntrada
+        /// picks the entry or the exit formula for the accounting value.
+        /// </summary>
+        public List<ImpostoCfop> Buscar(OutrasNotasEmitidas nota, List<OutrasNotasItens> itensValidos, bool isEntrada)
+        {
+            var retidos = _contexto.ObterTabela<OutrasNotasItensRetidos>().Where(x => x.CodigoNota == nota.Codigo).ToList();
+            var formaPagamento = _contexto.ObterTabela<FormaPagamento>().FirstOrDefault(x => x.Codigo == nota.CodigoFormaPagamento) ?? new FormaPagamento();
+            var configuracao = _contexto.ConfiguracoesExportacaoContabil.FirstOrDefault(x => x.Codigo == nota.CodigoEmpresa) ?? new ConfiguracaoExportacaoContabil();
+            var empresa = _contexto.Empresas.First(x => x.Codigo == nota.CodigoEmpresa);
+
+            return itensValidos
+                .Select(x => Criar(x, nota, retidos.FirstOrDefault(r => r.CodigoItem == x.CodigoItem), formaPagamento, x.NaturezaMaterial, configuracao, empresa, isEntrada, itensValidos))
+                .ToList()
+                .GroupBy(x => new { x.DescricaoCfop, x.AliquotaIcms })
+                .Select(x => PopularImpostoCfop(x.ToList()))
+                .ToList();
+        }
+}
 }

@@ -1,3 +1,5 @@
+using System.Linq;
+using System.Collections.Generic;
 using System.Text.RegularExpressions;
 using Mivorio.Empresarial.BD;
 using Mivorio.Empresarial.BD.Enumeradores;
@@ -6,6 +8,7 @@ using Mivorio.Empresarial.BD.Tabelas;
 using Mivorio.IntegracaoSyn.Entidades.Enumeradores;
 using Mivorio.IntegracaoSyn.Entidades.Lancamentos.Base;
 using Mivorio.IntegracaoSyn.Entidades.Relatorios.Fiscal;
+using TipoPagamento = Mivorio.Empresarial.BD.Enumeradores.TipoPagamento;
 
 namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.OutrasNotas {
     public class BuscarImpostosEstaduaisServico {
@@ -31,5 +34,19 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.OutrasNotas {
                                            ValorIcmsSt          = itens.ValorIcmsSt
                                        };
         }
-    }
+
+        /// <summary>The ICMS ST line of each item of the note whose nature is integrated into accounting.</summary>
+        public List<ImpostoEstadual> Buscar(int codigo) {
+            return (from nota in _contexto.OutrasNotas
+                    join item in _contexto.OutrasNotasItens on nota.Codigo equals item.CodigoNota
+                    join natureza in _contexto.NaturezasMateriais on item.CodigoCme equals natureza.Codigo
+                    from formaPagamento in _contexto.ObterTabela<FormaPagamento>().Where(x => x.Codigo == nota.CodigoFormaPagamento).DefaultIfEmpty()
+                    where nota.Codigo == codigo && natureza.IntegrarContabilidade
+                    orderby item.CodigoItem
+                    select new { item, natureza, formaPagamento })
+                .ToList()
+                .Select(x => Criar(x.item, x.natureza, x.formaPagamento ?? new FormaPagamento()))
+                .ToList();
+        }
+}
 }

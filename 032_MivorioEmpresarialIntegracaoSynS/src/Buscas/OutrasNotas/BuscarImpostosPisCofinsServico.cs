@@ -1,3 +1,5 @@
+using System.Linq;
+using System.Collections.Generic;
 using System.Text.RegularExpressions;
 using Mivorio.Empresarial.BD;
 using Mivorio.Empresarial.BD.Enumeradores;
@@ -57,5 +59,17 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.OutrasNotas
 
             return material.CodigoTabelaSpedtipoDeditoPisCofins ?? natureza.CodigoTabelaSpedTipoDebitoPisCofins;
         }
-    }
+
+        /// <summary>The PIS/COFINS line of each valid item of the note.</summary>
+        public List<ImpostoFederal> Buscar(OutrasNotasEmitidas nota, List<OutrasNotasItens> itensValidos)
+        {
+            var codigosMateriais = itensValidos.Select(x => x.CodigoProduto).Distinct().ToList();
+            var materiais = _contexto.Materiais.Where(x => codigosMateriais.Contains(x.Codigo)).ToList();
+            var formaPagamento = _contexto.ObterTabela<FormaPagamento>().FirstOrDefault(x => x.Codigo == nota.CodigoFormaPagamento) ?? new FormaPagamento();
+
+            return itensValidos
+                .Select(x => Criar(x, formaPagamento, materiais.First(m => m.Codigo == x.CodigoProduto), x.NaturezaMaterial))
+                .ToList();
+        }
+}
 }

@@ -1,3 +1,5 @@
+using System.Linq;
+using System.Collections.Generic;
 using Mivorio.Empresarial.BD;
 using Mivorio.Empresarial.BD.Tabelas;
 using Mivorio.IntegracaoSyn.Entidades.Lancamentos.Base;
@@ -49,5 +51,19 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.Pdv
 
             return impostoFederal;
         }
-    }
+
+        /// <summary>The PIS/COFINS line of each item of the sale, with its item and nature.</summary>
+        public List<ImpostoFederal> Buscar(int codigo)
+        {
+            return (from lancamento in _contexto.LancamentoPdvItens
+                    join material in _contexto.Materiais on lancamento.CodigoMaterial equals material.Codigo
+                    join cme in _contexto.NaturezasMateriais on lancamento.CodigoCme equals cme.Codigo
+                    where lancamento.CodigoPdv == codigo
+                    orderby lancamento.SequenciaItem
+                    select new { lancamento, material, cme })
+                .ToList()
+                .Select(x => Criar(x.lancamento, x.material, x.cme))
+                .ToList();
+        }
+}
 }

@@ -1,3 +1,4 @@
+using System.Linq;
 using Mivorio.Empresarial.BD;
 using Mivorio.Empresarial.BD.Tabelas;
 using Mivorio.Empresarial.BD.Tabelas.Pdv;
@@ -59,7 +60,7 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.Pdv
                 ContribuinteIcms = entidadeCabecalho.NumeroIndicadorInscricaoEstadual.ToString(),
                 EmitenteDocumentoFiscal = "P",
                 FinalidadeOperacao = entidadeClassificacao != null && entidadeClassificacao.Contribuinte ? "0" : "1",
-                Pagamento = formaPagamento.TipoPagamento,
+                Pagamento = (Mivorio.IntegracaoSyn.Entidades.Enumeradores.TipoPagamento)formaPagamento.TipoPagamento,
                 MeioPagamento = formaPagamento.NumeroFormaPagamentoNfe.ToString(),
                 CodigoSituacaoDocumentoFiscal = VerificarSituacaoDocumento(lancamentoPdv.CodigoStatus, lancamentoPdv.CodigoStatusNfeRetorno ?? 0),
 
@@ -129,5 +130,24 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.Pdv
 
             return resultado;
         }
-    }
+
+        /// <summary>
+        /// The coupon header of the sale: with its printer, the printer's series, its customer and the
+        /// customer's classification, and its payment form.
+        /// </summary>
+        public List<CabecalhoCupom> Buscar(int codigo, Entidade entidadeFilial)
+        {
+            return (from pdv in _contexto.LancamentoPdv
+                    join impressora in _contexto.ImpressorasFiscais on pdv.CodigoImpressora equals impressora.Codigo
+                    from serie in _contexto.Series.Where(x => x.Codigo == (impressora.SatCfe ? impressora.CodigoSerieSatCfe : impressora.CodigoSerieNfce)).DefaultIfEmpty()
+                    from cliente in _contexto.Entidades.Where(x => x.Codigo == pdv.CodigoCliente).DefaultIfEmpty()
+                    from classificacao in _contexto.ObterTabela<EntidadeClassificacao>().Where(x => x.Codigo == cliente.CodigoClassificacao).DefaultIfEmpty()
+                    from formaPagamento in _contexto.ObterTabela<FormaPagamento>().Where(x => x.Codigo == pdv.CodigoFormaPagamento).DefaultIfEmpty()
+                    where pdv.CodigoPdv == codigo
+                    select new { pdv, serie, impressora, classificacao, cliente, formaPagamento })
+                .ToList()
+                .Select(x => PopularCabecalho(x.pdv, x.serie, x.impressora, x.classificacao, x.cliente ?? new Entidade(), x.formaPagamento ?? new FormaPagamento(), entidadeFilial))
+                .ToList();
+        }
+}
 }

@@ -1,3 +1,5 @@
+using System.Linq;
+using System.Collections.Generic;
 using Mivorio.Empresarial.BD;
 using Mivorio.Empresarial.BD.Enumeradores;
 using Mivorio.Empresarial.BD.Tabelas;
@@ -36,5 +38,22 @@ public class BuscarPlanoContaServico
         };
 
         return planoContaRetorno;
+    }
+
+    /// <summary>
+    /// The accounts with the given codes in the chart of the branch's company, with the branch's
+    /// CNPJ.
+    /// </summary>
+    public List<PlanoContaContabil> Buscar(List<int> codigosConta, int codigoFilial)
+    {
+        var filial = _contexto.Filiais.First(x => x.Codigo == codigoFilial);
+        var entidade = _contexto.Entidades.First(x => x.Codigo == filial.CodigoEntidade);
+
+        return _contexto.PlanoContas
+            .Where(x => x.CodigoEmpresa == filial.CodigoEmpresa && codigosConta.Contains(x.CodigoConta))
+            .OrderBy(x => x.DescricaoClassificacao)
+            .ToList()
+            .Select(x => CriarPlanoConta(x, entidade))
+            .ToList();
     }
 }

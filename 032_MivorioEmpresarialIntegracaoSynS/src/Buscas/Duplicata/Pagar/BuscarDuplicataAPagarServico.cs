@@ -1,4 +1,6 @@
 using System;
+using System.Collections.Generic;
+using System.Linq;
 using Mivorio.Empresarial.BD;
 using Mivorio.Empresarial.BD.Tabelas;
 using Mivorio.Empresarial.BD.Tabelas.Finaceiro;
@@ -45,5 +47,25 @@ public class BuscarDuplicataAPagarServico
             TabelaContabil = formaPagamento.CodigoTabelaContabil.GetValueOrDefault(),
             CodigoLancamento = (long)duplicata.Codigo
         };
+    }
+
+    /// <summary>
+    /// The payment records of the given bills: one per payment, with the bill's supplier and the
+    /// payment form of the bill.
+    /// </summary>
+    public List<DuplicataAPagar> Buscar(List<int> codigos, Entidade entidadeFilial)
+    {
+        var codigosDistintos = codigos.Distinct().ToList();
+
+        return (from duplicata in _contexto.TituloPagar
+                join duplicataBaixa in _contexto.TituloPagarBaixa on duplicata.Codigo equals duplicataBaixa.CodigoLancamento
+                join cliente in _contexto.Entidades on duplicata.CodigoEntidade equals cliente.Codigo
+                from formaPagamento in _contexto.ObterTabela<FormaPagamento>().Where(x => x.Codigo == duplicata.CodigoFormaPagamento).DefaultIfEmpty()
+                where codigosDistintos.Contains(duplicata.Codigo)
+                orderby duplicata.Codigo, duplicataBaixa.NumeroParcela
+                select new { duplicata, cliente, duplicataBaixa, formaPagamento })
+            .ToList()
+            .Select(x => CriarDuplicatasAReceber(x.duplicata, x.cliente, x.duplicataBaixa, entidadeFilial, x.formaPagamento ?? new FormaPagamento()))
+            .ToList();
     }
 }

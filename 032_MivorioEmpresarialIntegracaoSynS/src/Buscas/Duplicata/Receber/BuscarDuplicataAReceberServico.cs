@@ -1,4 +1,6 @@
 using System;
+using System.Collections.Generic;
+using System.Linq;
 using Mivorio.Empresarial.BD;
 using Mivorio.Empresarial.BD.Tabelas;
 using Mivorio.IntegracaoSyn.Entidades.Lancamentos.Duplicata.Receber;
@@ -42,5 +44,25 @@ public class BuscarDuplicataAReceberServico
             TabelaContabil = formaPagamento.CodigoTabelaContabil.GetValueOrDefault(),
             CodigoLancamento = (long)duplicata.Codigo
         };
+    }
+
+    /// <summary>
+    /// The receipt records of the given bills: one per receipt, with the bill's customer and the
+    /// payment form of the bill.
+    /// </summary>
+    public List<DuplicataAReceber> Buscar(List<int> codigos, Entidade entidadeFilial)
+    {
+        var codigosDistintos = codigos.Distinct().ToList();
+
+        return (from duplicata in _contexto.ObterTabela<TituloReceber>()
+                join duplicataBaixa in _contexto.ObterTabela<TituloReceberBaixa>() on duplicata.Codigo equals duplicataBaixa.CodigoLancamento
+                join cliente in _contexto.Entidades on duplicata.CodigoEntidade equals cliente.Codigo
+                from formaPagamento in _contexto.ObterTabela<FormaPagamento>().Where(x => x.Codigo == duplicata.CodigoFormaPagamento).DefaultIfEmpty()
+                where codigosDistintos.Contains(duplicata.Codigo)
+                orderby duplicata.Codigo, duplicataBaixa.NumeroParcela
+                select new { duplicata, cliente, duplicataBaixa, formaPagamento })
+            .ToList()
+            .Select(x => CriarDuplicatasAReceber(x.duplicata, x.cliente, x.duplicataBaixa, entidadeFilial, x.formaPagamento ?? new FormaPagamento()))
+            .ToList();
     }
 }

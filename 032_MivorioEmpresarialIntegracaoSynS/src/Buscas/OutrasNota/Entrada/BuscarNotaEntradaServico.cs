@@ -155,5 +155,24 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.OutrasNota.Entrada
             // used for totals.
             return Math.Round(nota.ValorDesconto + itens.Sum(x => x.ValorDescontoItem), 7);
         }
-    }
+
+        /// <summary>
+        /// The fiscal document of the received note: with its registration and the registration's
+        /// classification, its payment form, the registration's and the branch's cities and the
+        /// company's tax rates, accounting export settings and line of business.
+        /// </summary>
+        public List<DocumentoFiscal> Buscar(OutrasNotasEmitidas nota, Entidade entidadeFilial, List<OutrasNotasItens> itensValidos)
+        {
+            var entidade = _contexto.Entidades.First(x => x.Codigo == nota.CodigoEntidade);
+            var classificacao = _contexto.ObterTabela<EntidadeClassificacao>().FirstOrDefault(x => x.Codigo == entidade.CodigoClassificacao);
+            var formaPagamento = _contexto.ObterTabela<FormaPagamento>().FirstOrDefault(x => x.Codigo == nota.CodigoFormaPagamento) ?? new FormaPagamento();
+            var cidadeOrigem = _contexto.ObterTabela<Cidade>().FirstOrDefault(x => x.Codigo == entidade.CodigoCidade) ?? new Cidade();
+            var cidadeDestino = _contexto.ObterTabela<Cidade>().FirstOrDefault(x => x.Codigo == entidadeFilial.CodigoCidade) ?? new Cidade();
+            var imposto = _contexto.ObterTabela<Imposto>().FirstOrDefault(x => x.Codigo == nota.CodigoEmpresa) ?? new Imposto();
+            var configuracao = _contexto.ConfiguracoesExportacaoContabil.FirstOrDefault(x => x.Codigo == nota.CodigoEmpresa) ?? new ConfiguracaoExportacaoContabil();
+            var empresa = _contexto.Empresas.First(x => x.Codigo == nota.CodigoEmpresa);
+
+            return new List<DocumentoFiscal> { CriarDocumentoFiscal(nota, entidade, classificacao, formaPagamento, cidadeOrigem, cidadeDestino, entidadeFilial, itensValidos, imposto, configuracao, empresa) };
+        }
+}
 }

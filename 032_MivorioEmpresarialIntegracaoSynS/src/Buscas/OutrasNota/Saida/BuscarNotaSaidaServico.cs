@@ -55,7 +55,7 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.OutrasNota.Saida
                 ContribuinteCms = RetornoTipoContribuinte(entidadeDocumento, entidadeClassificacao),
                 EminenteDocumentoFiscal = tipoDocumento.NumeroFormaEmissao == 0 ? "P" : "T",
                 FinalidadeOperacao = entidadeClassificacao != null && entidadeClassificacao.Codigo > 0 ? entidadeClassificacao.NumeroClassificacao : 0,
-                TipoPagamento = formaPagamento.TipoPagamento,
+                TipoPagamento = (Mivorio.IntegracaoSyn.Entidades.Enumeradores.TipoPagamento)formaPagamento.TipoPagamento,
                 MeioPagamento = formaPagamento.NumeroFormaPagamentoNfe,
                 CodigoSituacaoDocumentoFiscal = nota.StatusNfe == (int)ETipoNotaEmitida.Cancelada ? TipoSituacaoDocumentoFiscal.Cancelado : TipoSituacaoDocumentoFiscal.Integro,
                 Cancelado = nota.StatusNfe == (int)ETipoNotaEmitida.Cancelada,
@@ -188,5 +188,20 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.OutrasNota.Saida
 
             return result;
         }
-    }
+
+        /// <summary>
+        /// The fiscal document of the issued note: with the key of the note it references, its
+        /// document type, its registration and the registration's classification and its payment form.
+        /// </summary>
+        public List<DocumentoFiscal> Buscar(OutrasNotasEmitidas nota, Entidade filial, List<OutrasNotasItens> itensValidos)
+        {
+            var referencia = _contexto.ObterTabela<OutrasNotasChaveReferencia>().FirstOrDefault(x => x.CodigoNota == nota.Codigo);
+            var tipoDocumento = _contexto.TiposDocumento.FirstOrDefault(x => x.Codigo == nota.CodigoTipoDocumento);
+            var entidade = _contexto.Entidades.First(x => x.Codigo == nota.CodigoEntidade);
+            var classificacao = _contexto.ObterTabela<EntidadeClassificacao>().FirstOrDefault(x => x.Codigo == entidade.CodigoClassificacao);
+            var formaPagamento = _contexto.ObterTabela<FormaPagamento>().FirstOrDefault(x => x.Codigo == nota.CodigoFormaPagamento) ?? new FormaPagamento();
+
+            return new List<DocumentoFiscal> { CriarDocumentoFiscal(nota, itensValidos, referencia, tipoDocumento, entidade, classificacao, formaPagamento, filial) };
+        }
+}
 }
