@@ -1,7 +1,7 @@
 #region using
 using System;
 using calviFen.DeclaracaoImportacao.Entities;
-using calviFen.Utils;
+using Mivorio.PequenasEmpresas.Utils;
 #endregion
 
 namespace calviFen.DeclaracaoImportacao.Services
