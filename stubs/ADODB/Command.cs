@@ -48,11 +48,17 @@ namespace ADODB
             return rs;
         }
 
-        // Puts the parameters on the provider command; SqlClient takes named markers where ADO's text has "?".
+        // Puts the parameters on the provider command; SqlClient takes named markers where ADO's text has "?",
+        // and an ODBC call escape, which SQL Server's OLE DB provider accepts, as EXEC.
         internal List<DbParameter> Bind(DbCommand cmd, bool isSql)
         {
             var bound = new List<DbParameter>();
-            if (isSql && cmd.CommandType == System.Data.CommandType.Text) cmd.CommandText = NameMarkers(cmd.CommandText);
+            if (isSql && cmd.CommandType == System.Data.CommandType.Text)
+            {
+                var chamada = System.Text.RegularExpressions.Regex.Match(cmd.CommandText ?? "", @"^\s*\{\s*call\s+([^\s(}]+)\s*(?:\((.*)\))?\s*\}\s*$", System.Text.RegularExpressions.RegexOptions.IgnoreCase | System.Text.RegularExpressions.RegexOptions.Singleline);
+                if (chamada.Success) cmd.CommandText = "EXEC " + chamada.Groups[1].Value + " " + chamada.Groups[2].Value;
+                cmd.CommandText = NameMarkers(cmd.CommandText);
+            }
             for (int i = 0; i < Parameters.Count; i++)
             {
                 var p = Parameters[i];

@@ -1,7 +1,7 @@
 namespace Mivorio.Empresarial.Entities
 {
     /// <summary>A sales order (TBL_PEDIDOS) as the payment-term rules see it.</summary>
-    public class Pedido : Faturamento.LancamentoFaturamento
+    public partial class Pedido : Faturamento.LancamentoFaturamento
     {
     }
 }

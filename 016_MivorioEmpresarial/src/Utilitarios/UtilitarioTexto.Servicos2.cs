@@ -14,6 +14,19 @@ namespace Mivorio.Empresarial.Utilitarios
             return DigitoCnpj(digitos, 12) == digitos[12] - '0' && DigitoCnpj(digitos, 13) == digitos[13] - '0';
         }
 
+        /// <summary>
+        /// The text without accents and without the characters that are neither letters, digits nor spaces, but
+        /// for the ones given (the notes written to fiscal documents); null stays null.
+        /// </summary>
+        public static string RemoverAcentos(string texto, params char[] caracteresPermitidos)
+        {
+            var semAcentos = RemoverAcentos(texto);
+            if (semAcentos == null)
+                return null;
+            var permitidos = caracteresPermitidos ?? new char[0];
+            return new string(semAcentos.Where(x => char.IsLetterOrDigit(x) || char.IsWhiteSpace(x) || permitidos.Contains(x)).ToArray());
+        }
+
         /// <summary>The text without its digits.</summary>
         public static string RemoverNumeros(string texto)
         {

@@ -42,16 +42,22 @@ CREATE TABLE IF NOT EXISTS TBL_NOTAS_FATURAMENTO_FORMAS_PAGAMENTO (CD_LANCAMENTO
     ADD COLUMN IF NOT EXISTS DT_VENCIMENTO TIMESTAMP, ADD COLUMN IF NOT EXISTS CD_USUARIO INTEGER, ADD COLUMN IF NOT EXISTS CD_USUARIOAT INTEGER,
     ADD COLUMN IF NOT EXISTS DT_CADASTRO TIMESTAMP, ADD COLUMN IF NOT EXISTS DT_ATUALIZACAO TIMESTAMP");
             BancoServicos.CompletarColunas<Pedido>();
+            BancoServicos.Executar(@"CREATE TABLE IF NOT EXISTS TBL_NOTAS_FATURAMENTO (CD_LANCAMENTO INTEGER NOT NULL PRIMARY KEY);
+ALTER TABLE TBL_NOTAS_FATURAMENTO ADD COLUMN IF NOT EXISTS CD_EMPRESA INTEGER, ADD COLUMN IF NOT EXISTS CD_FILIAL INTEGER, ADD COLUMN IF NOT EXISTS CD_ENTIDADE INTEGER,
+    ADD COLUMN IF NOT EXISTS CD_FORMA_PAGAMENTO INTEGER, ADD COLUMN IF NOT EXISTS CD_CARTEIRA INTEGER, ADD COLUMN IF NOT EXISTS VL_TOTAL NUMERIC(18,2), ADD COLUMN IF NOT EXISTS DT_EMISSAO TIMESTAMP;
+DELETE FROM TBL_NOTAS_FATURAMENTO WHERE CD_LANCAMENTO BETWEEN 9000 AND 9099;");
             BancoServicos.Executar(@"
-TRUNCATE TBL_PEDIDOS, TBL_FINANCEIRO_FORMAS_PAGAMENTO_DIAS, TBL_NOTAS_FATURAMENTO_PARCELAS, TBL_NOTAS_FATURAMENTO_FORMAS_PAGAMENTO;
+DELETE FROM TBL_PEDIDOS WHERE CD_PEDIDO BETWEEN 7000 AND 7099;
+TRUNCATE TBL_FINANCEIRO_FORMAS_PAGAMENTO_DIAS, TBL_NOTAS_FATURAMENTO_PARCELAS, TBL_NOTAS_FATURAMENTO_FORMAS_PAGAMENTO;
 INSERT INTO TBL_FINANCEIRO_FORMAS_PAGAMENTO (CD_FORMA_PAGAMENTO, DS_FORMA_PAGAMENTO, CD_CARTEIRA, CD_TIPO_PAGAMENTO, VL_MINIMO_PARCELA, X_GERAR_DIFERENCA_PRIMEIRA_PARCELA) VALUES
     (30, '30/60/90 DIAS', 4, 1, 10, FALSE), (31, '30/60/90 DIF. 1ª', 4, 1, 0, TRUE), (32, '30/60/90 MIN. 50', 4, 1, 50, FALSE), (33, 'PIX', 5, 0, 0, FALSE);
 INSERT INTO TBL_FINANCEIRO_FORMAS_PAGAMENTO_DIAS (CD_FORMA_PAGAMENTO, CD_ITEM, NR_DIAS) VALUES
     (30, 3, 90), (30, 1, 30), (30, 2, 60), (31, 1, 30), (31, 2, 60), (31, 3, 90), (32, 1, 30), (32, 2, 60), (32, 3, 90);
 INSERT INTO TBL_PEDIDOS (CD_PEDIDO, CD_EMPRESA, CD_FILIAL, CD_ENTIDADE, CD_FORMA_PAGAMENTO, CD_CARTEIRA, VL_TOTAL, DT_EMISSAO) VALUES
-    (7001, 1, 1, 5101, 30, 4, 100.019, '2026-03-10'), (7002, 1, 1, 5101, 31, 4, 100.01, '2026-03-10'), (7003, 1, 1, 5101, 32, 4, 100, '2026-03-10'),
+    (7001, 1, 1, 5101, 30, 4, 100.01, '2026-03-10'), (7002, 1, 1, 5101, 31, 4, 100.01, '2026-03-10'), (7003, 1, 1, 5101, 32, 4, 100, '2026-03-10'),
     (7004, 1, 1, 5101, 30, 4, 250, '2026-03-10');
 INSERT INTO TBL_NOTAS_FATURAMENTO_FORMAS_PAGAMENTO (CD_LANCAMENTO, CD_FORMA_PAGAMENTO, VL_VALOR) VALUES (9001, 33, 1);
+INSERT INTO TBL_NOTAS_FATURAMENTO (CD_LANCAMENTO, CD_EMPRESA, CD_FILIAL, CD_ENTIDADE, CD_FORMA_PAGAMENTO, CD_CARTEIRA, VL_TOTAL, DT_EMISSAO) VALUES (9002, 1, 1, 5101, 31, 6, 90, '2026-03-10');
 INSERT INTO TBL_NOTAS_FATURAMENTO_PARCELAS (CD_LANCAMENTO, NR_PARCELA, VL_PARCELA) VALUES (9001, 1, 1);");
         }
 
@@ -75,8 +81,8 @@ INSERT INTO TBL_NOTAS_FATURAMENTO_PARCELAS (CD_LANCAMENTO, NR_PARCELA, VL_PARCEL
             Assert.Equal(4, pagamento.CodigoCarteira);
             Assert.Equal(100.01m, pagamento.Valor);
             var parcelas = Parcelas("TBL_PEDIDOS_PARCELAS", "CD_PEDIDO", 7001);
-            // The total cut to cents (100.01) split in three: the cents left over go one to each of the first.
-            Assert.Equal(new[] { 33.34m, 33.34m, 33.33m }, parcelas.Select(p => p.Valor));
+            // 100.01 split in three and cut to cents: the two cents left over go to the last.
+            Assert.Equal(new[] { 33.33m, 33.33m, 33.35m }, parcelas.Select(p => p.Valor));
             Assert.Equal(new[] { new DateTime(2026, 4, 9), new DateTime(2026, 5, 9), new DateTime(2026, 6, 8) }, parcelas.Select(p => p.DataVencimento));
             Assert.All(parcelas, p => Assert.Equal(pagamento.Codigo, p.CodigoPagamento));
             Assert.Equal("", servico.ObterDescricoesTodosPagamentos());
@@ -120,7 +126,7 @@ INSERT INTO TBL_NOTAS_FATURAMENTO_PARCELAS (CD_LANCAMENTO, NR_PARCELA, VL_PARCEL
 
             Assert.Equal(new[] { 200m, 50m }, servico.RetornarTodosPagamentos().Select(p => p.Valor));
             var parcelas = Parcelas("TBL_PEDIDOS_PARCELAS", "CD_PEDIDO", 7004);
-            Assert.Equal(new[] { 66.67m, 66.67m, 66.66m, 50m }, parcelas.Select(p => p.Valor));
+            Assert.Equal(new[] { 66.66m, 66.66m, 66.68m, 50m }, parcelas.Select(p => p.Valor));
             Assert.Equal(new DateTime(2026, 3, 10), parcelas.Last().DataVencimento);
             Assert.Equal(pix.Codigo, parcelas.Last().CodigoPagamento);
 
@@ -136,6 +142,19 @@ INSERT INTO TBL_NOTAS_FATURAMENTO_PARCELAS (CD_LANCAMENTO, NR_PARCELA, VL_PARCEL
             }
             Assert.NotEqual(pix.Codigo, copiadas.Last().CodigoPagamento);
             Assert.Equal(250m, nota.CalcularValorPagamentos());
+        }
+
+        [Fact]
+        public void ANotaAgrupadaGravaOPagamentoDoCabecalhoEOsIntervalosDaForma()
+        {
+            var repositorio = new FaturamentoRepositorio(RepositorioBaseEmpresarial.ObterInstancia);
+
+            Assert.Equal(new[] { (1, 30), (2, 60), (3, 90) }, repositorio.ObterIntervalosFormaPagamento(30).Select(i => (i.Item, i.Dias)));
+            Assert.Empty(repositorio.ObterIntervalosFormaPagamento(33));
+
+            var codigo = repositorio.InserirPagamentoNotaFiscal(9002, 12);
+            var pagamento = Assert.Single(new PagamentoLancamentoServico(OrigemPagamento.NotaFiscal, TipoPagamento.Receber, 9002).RetornarTodosPagamentos());
+            Assert.Equal((codigo, 31, 6, 90m), (pagamento.Codigo, pagamento.CodigoFormaPagamento, pagamento.CodigoCarteira.Value, pagamento.Valor));
         }
     }
 }

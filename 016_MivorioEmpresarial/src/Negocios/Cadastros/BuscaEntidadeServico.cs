@@ -16,7 +16,7 @@ namespace Mivorio.Empresarial.Negocios.Cadastros
     /// Registrations (TBL_ENTIDADES: customers, carriers, salespeople, branches) with their cities,
     /// delivery addresses, contacts, credit and links to the sales-force service.
     /// </summary>
-    public class BuscaEntidadeServico
+    public partial class BuscaEntidadeServico
     {
         private readonly BancoContextoBase _contexto;
 

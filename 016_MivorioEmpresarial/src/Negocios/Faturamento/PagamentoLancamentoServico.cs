@@ -16,9 +16,9 @@ namespace Mivorio.Empresarial.Negocios.Faturamento
     /// The payments of one sales document (order, quotation, service order, invoice, other note) and
     /// their instalments, as 026's screens generate them: a payment takes the header's payment term,
     /// wallet and total; its instalments follow the term's day offsets (TBL_FINANCEIRO_FORMAS_PAGAMENTO_DIAS,
-    /// one instalment per row, due on the emission date plus NR_DIAS), the value cut to cents and split
-    /// evenly, the cents left over going to the first instalment when the term says so
-    /// (X_GERAR_DIFERENCA_PRIMEIRA_PARCELA), else one cent to each of the first ones; an instalment below
+    /// one instalment per row, due on the emission date plus NR_DIAS), the value split evenly and cut to
+    /// cents, the cents left over going to the first instalment when the term says so
+    /// (X_GERAR_DIFERENCA_PRIMEIRA_PARCELA), else to the last, as 026's NF-e import does; an instalment below
     /// the term's minimum (VL_MINIMO_PARCELA) throws ValorMinimoPermitidoParcelaExcecao once the rows
     /// are written (the screens then remove the document's payments).
     /// </summary>
@@ -203,7 +203,7 @@ namespace Mivorio.Empresarial.Negocios.Faturamento
 
         /// <summary>
         /// Replaces the document's payments by one on the header's term and wallet, worth the given value
-        /// or, without one, the document's total cut to cents.
+        /// or, without one, the document's total (in cents).
         /// </summary>
         public Pagamento GerarPagamento(decimal? valor = null)
         {
@@ -217,7 +217,7 @@ namespace Mivorio.Empresarial.Negocios.Faturamento
             {
                 CodigoFormaPagamento = lancamento.CodigoFormaPagamento,
                 CodigoCarteira = lancamento.CodigoCarteira,
-                Valor = valor ?? decimal.Truncate(lancamento.ValorTotal * 100m) / 100m,
+                Valor = valor ?? Math.Round(lancamento.ValorTotal, 2, MidpointRounding.AwayFromZero),
                 DataCadastro = agora,
                 DataAtualizacao = agora,
                 UtilizouFormaPagamentoCabecalho = true
@@ -365,20 +365,16 @@ namespace Mivorio.Empresarial.Negocios.Faturamento
         }
 
         /// <summary>
-        /// The instalments' values: the value cut to cents, split evenly in cents; the cents the split
-        /// leaves go all to the first instalment when the term says so, else one to each of the first.
+        /// The instalments' values, as 026's own instalment generation splits a value: each instalment
+        /// is the value divided evenly and cut to cents; what the cut leaves (rounded to cents) goes to
+        /// the first instalment when the term says so, else to the last.
         /// </summary>
         public static decimal[] CalcularValoresParcelas(decimal valor, int quantidade, bool diferencaPrimeiraParcela)
         {
-            var centavos = (long)decimal.Truncate(valor * 100m);
-            var parcela = centavos / quantidade;
-            var resto = centavos - parcela * quantidade;
-            var valores = new decimal[quantidade];
-            for (var i = 0; i < quantidade; i++)
-            {
-                var ajuste = diferencaPrimeiraParcela ? (i == 0 ? resto : 0) : (i < resto ? 1 : 0);
-                valores[i] = (parcela + ajuste) / 100m;
-            }
+            var parcela = decimal.Truncate(valor / quantidade * 100m) / 100m;
+            var resto = Math.Round(valor - parcela * quantidade, 2, MidpointRounding.AwayFromZero);
+            var valores = Enumerable.Repeat(parcela, quantidade).ToArray();
+            valores[diferencaPrimeiraParcela ? 0 : quantidade - 1] += resto;
             return valores;
         }
 

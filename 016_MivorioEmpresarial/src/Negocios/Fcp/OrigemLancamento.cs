@@ -7,5 +7,21 @@ namespace Mivorio.Empresarial.Negocios.Fcp.Enum
         NotaFaturamento = 2,
         OutrasNotas = 3,
         Orcamento = 4,
+
+        // The screens that build the lot service (LoteServico) name their own origin.
+        Sistema,
+        Estoque,
+        Fracionamento,
+        Produtos,
+        ControleEstoque,
+        Orcamentos_Itens_Lote,
+        OrdemProducao,
+        OrdemProducaoProduzido,
+        Ordem_Servico,
+        PedidoVenda,
+        PreVenda,
+        Requisicao,
+        TelaOutrasNotas,
+        CompraNfe,
     }
 }

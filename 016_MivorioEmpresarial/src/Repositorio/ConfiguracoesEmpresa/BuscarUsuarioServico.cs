@@ -9,7 +9,7 @@ using Mivorio.Empresarial.BD.Tabelas.MercosMobile;
 namespace Mivorio.Empresarial.Repositorio.ConfiguracoesEmpresa
 {
     /// <summary>Users (TBL_USUARIOS) and their links to the salespeople of the sales-force service.</summary>
-    public class BuscarUsuarioServico
+    public partial class BuscarUsuarioServico
     {
         private readonly BancoContextoBase _contexto;
 

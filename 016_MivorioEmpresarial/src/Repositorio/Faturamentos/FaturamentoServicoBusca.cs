@@ -10,7 +10,7 @@ using Mivorio.Empresarial.Utilitarios.Enums.Faturamento;
 namespace Mivorio.Empresarial.Repositorio.Faturamentos
 {
     /// <summary>Sales invoices (TBL_NOTAS_FATURAMENTO) as the sales-force integration (034) sends them.</summary>
-    public class FaturamentoServicoBusca
+    public partial class FaturamentoServicoBusca
     {
         private readonly BancoContextoBase _contexto;
 

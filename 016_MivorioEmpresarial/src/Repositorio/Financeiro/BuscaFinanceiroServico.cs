@@ -14,7 +14,7 @@ namespace Mivorio.Empresarial.Repositorio.Financeiro
     /// Payment terms, receivables, cheques and currency rates as the sales-force integration (034)
     /// reads them, with their links to the service.
     /// </summary>
-    public class BuscaFinanceiroServico
+    public partial class BuscaFinanceiroServico
     {
         private const string SelectTitulos =
             "SELECT T.CD_LANCAMENTO AS Codigo, T.CD_LANCAMENTO AS CodigoTituloReceber, P.NR_PARCELA AS NumeroParcela, " +

@@ -8,7 +8,7 @@ using Mivorio.Empresarial.Entities.Materiais;
 namespace Mivorio.Empresarial.Repositorio.Materiais
 {
     /// <summary>The materials (TBL_MATERIAIS) as the sales and stock screens read them.</summary>
-    public class MaterialRepositorio
+    public partial class MaterialRepositorio
     {
         /// <summary>The callers hand in the program's repository; the rows are read through the data
         /// context on the program's connection entry, with the values as parameters.</summary>

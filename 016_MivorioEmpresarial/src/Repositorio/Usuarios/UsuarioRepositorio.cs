@@ -7,7 +7,7 @@ using Mivorio.Empresarial.Entities.Usuarios;
 namespace Mivorio.Empresarial.Repositorio.Usuarios
 {
     /// <summary>The system users (TBL_USUARIOS) with the settings the screens read.</summary>
-    public class UsuarioRepositorio
+    public partial class UsuarioRepositorio
     {
         /// <summary>The callers hand in the program's repository (or the login's ADODB one); the row is
         /// read through the data context on the program's connection entry, with the code as a parameter.</summary>

@@ -5,7 +5,7 @@ namespace Mivorio.Empresarial.BD.Tabelas.Faturamento.Pedidos
 {
     /// <summary>Order settings of a branch (TBL_CONFIGURACOES_PEDIDOS).</summary>
     [Table("TBL_CONFIGURACOES_PEDIDOS")]
-    public class ConfiguracaoPedido
+    public partial class ConfiguracaoPedido
     {
         [Column("CD_CONFIGURACAO"), PrimaryKey]
         public int Codigo { get; set; }

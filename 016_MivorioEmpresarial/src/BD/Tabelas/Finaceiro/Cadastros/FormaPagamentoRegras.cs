@@ -41,7 +41,7 @@ namespace Mivorio.Empresarial.BD.Tabelas
 
     /// <summary>The financial settings of a branch (TBL_FINANCEIRO_CONFIGURACOES): the columns the payment rules read.</summary>
     [Table("TBL_FINANCEIRO_CONFIGURACOES")]
-    public class FinanceiroConfiguracao
+    public partial class FinanceiroConfiguracao
     {
         [Column("CD_EMPRESA")]
         public int CodigoEmpresa { get; set; }

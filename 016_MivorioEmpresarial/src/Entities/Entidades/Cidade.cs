@@ -1,0 +1,10 @@
+namespace Mivorio.Empresarial.Entities.Entidades
+{
+    /// <summary>A city (TBL_ENDERECO_CIDADES) with its state.</summary>
+    public class Cidade
+    {
+        public int Codigo { get; set; }
+        public string Descricao { get; set; }
+        public string UF { get; set; }
+    }
+}

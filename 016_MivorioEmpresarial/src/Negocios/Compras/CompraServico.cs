@@ -1,0 +1,41 @@
+using System.Linq;
+using LinqToDB;
+using Mivorio.Empresarial.BD;
+using Mivorio.Empresarial.BD.Tabelas;
+
+namespace Mivorio.Empresarial.Negocios.Compras
+{
+    /// <summary>Purchases of the company and branch: entry invoices (TBL_COMPRAS_NOTAFISCAL_ENTRADA) and their items.</summary>
+    public class CompraServico
+    {
+        private readonly BancoContextoBase _contexto;
+        private readonly int _codigoEmpresa;
+        private readonly int _codigoFilial;
+
+        public CompraServico(BancoContextoBase contexto, int codigoEmpresa, int codigoFilial)
+        {
+            _contexto = contexto;
+            _codigoEmpresa = codigoEmpresa;
+            _codigoFilial = codigoFilial;
+        }
+
+        /// <summary>The entry invoice of the code, or null.</summary>
+        public NotaCompra ObterNotaCompra(int codigoLancamento)
+        {
+            return _contexto.GetTable<NotaCompra>().FirstOrDefault(x => x.Codigo == codigoLancamento);
+        }
+
+        /// <summary>
+        /// The material's item of the company and branch's latest entry invoice (by emission date, then code),
+        /// with its quantities, values and taxes; null when the material was never bought.
+        /// </summary>
+        public NotaCompraItens ObterUltimaCompraMaterial(int codigoMaterial)
+        {
+            return (from i in _contexto.GetTable<NotaCompraItens>()
+                    join n in _contexto.GetTable<NotaCompra>() on i.CodigoEntrada equals n.Codigo
+                    where i.CodigoMaterial == codigoMaterial && n.CodigoEmpresa == _codigoEmpresa && n.CodigoFilial == _codigoFilial
+                    orderby n.DataEmissao descending, n.Codigo descending, i.Codigo descending
+                    select i).FirstOrDefault();
+        }
+    }
+}
