@@ -13,7 +13,7 @@ Partial Public Module Funcoes
 #Region "Atributos"
 #End Region
 
-    Public Function Busca_MaxItem(ByVal Campo As String, ByVal Tabela As String, ByVal Filtro As String) As Long
+    Public Function Busca_MaxItem(ByVal Campo As String, ByVal Tabela As String, Optional ByVal Filtro As String = "") As Long
         Try
             If Len(Tabela) = 0 Then
                 Busca_MaxItem = 0
@@ -301,7 +301,7 @@ Partial Public Module Funcoes
         End Try
     End Function
 
-    Public Function Busca_DataHora_Servidor(ByVal command As Byte) As Date
+    Public Function Busca_DataHora_Servidor(Optional ByVal command As Byte = 0) As Date
         Dim NewDateTime As Date = viewModel.GetRecordsetValue(Of Date)("GETDATE() AS DT_SERVIDOR", "", "")
 
         Select Case command

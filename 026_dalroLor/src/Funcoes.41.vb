@@ -85,7 +85,7 @@ Partial Module Funcoes
         End Try
     End Function
 
-    Public Sub Formata_Campos(ByRef status As String)
+    Public Sub Formata_Campos(Optional ByRef status As String = "")
         Try
             status = "Aguarde... Formatando Campos."
             Application.DoEvents()

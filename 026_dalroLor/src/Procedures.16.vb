@@ -32,7 +32,7 @@ Partial Public Module Procedures
             Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " + Reflection.MethodBase.GetCurrentMethod().Name, "", Nothing)
         End Try
     End Sub
-    Public Sub ComFocus(ByVal Formulario As System.Windows.Forms.Form, ByVal Campo As System.Windows.Forms.Control, ByVal Info As String, ByVal Comando As Integer)
+    Public Sub ComFocus(ByVal Formulario As System.Windows.Forms.Form, ByVal Campo As System.Windows.Forms.Control, Optional ByVal Info As String = "", Optional ByVal Comando As Integer = 0)
         Try
             txt_DescCampo = Campo.Text
             Campo.BackColor = System.Drawing.Color.Lavender
@@ -48,7 +48,7 @@ Partial Public Module Procedures
             Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " + Reflection.MethodBase.GetCurrentMethod().Name, "", Nothing)
         End Try
     End Sub
-    Public Sub SemFocus(ByVal Formulario As System.Windows.Forms.Form, ByVal Campo As System.Windows.Forms.Control, ByVal Tipo As Byte)
+    Public Sub SemFocus(ByVal Formulario As System.Windows.Forms.Form, ByVal Campo As System.Windows.Forms.Control, Optional ByVal Tipo As Byte = 1)
         Try
             Select Case Tipo
                 Case 1

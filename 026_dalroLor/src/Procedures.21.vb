@@ -104,7 +104,7 @@ Partial Public Module Procedures
         End If
     End Sub
 
-    Public Sub Abrir_RecordSet(Ds_Natureza_Evento As String, Ds_Formulario As String, Cod_Tipo As Long, ByRef Tabela As ADODB.Recordset, SqlPesq As String)
+    Public Sub Abrir_RecordSet(Ds_Natureza_Evento As String, Ds_Formulario As String, Optional Cod_Tipo As Long = 0, Optional ByRef Tabela As ADODB.Recordset = Nothing, Optional SqlPesq As String = "")
         Try
             If SqlPesq.ToUpper.IndexOf(" JOIN ") < 0 Then
                 ' The NOLOCK hint is added only to queries without a JOIN, and to every " WHERE "

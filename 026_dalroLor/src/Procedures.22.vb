@@ -168,7 +168,7 @@ Public Module Procedures
 
     End Sub
 
-    Public Sub Provider_Erro(ByVal Provider As ErrorProvider, ByVal Campo As Control, ByVal Mensagem As String,
+    Public Sub Provider_Erro(ByVal Provider As ErrorProvider, ByVal Campo As Control, Optional ByVal Mensagem As String = "",
                              Optional ByVal Alinhamento As ErrorIconAlignment = ErrorIconAlignment.MiddleLeft)
 
         Try

@@ -7,7 +7,7 @@ Partial Public Module Procedures
     ''' Records the error in the history and then shows one message chosen by its text. Connection
     ''' failures end the application.
     ''' </summary>
-    Public Sub Trata_Erros(Erro As String, Ds_Formulario As String, Optional exception As System.Exception = Nothing)
+    Public Sub Trata_Erros(Erro As String, Optional Ds_Formulario As String = "", Optional exception As Object = Nothing)
         Try
             ' PEGA O ERRO E GRAVA O TEXTO EM UM ARQUIVO TXT, CASO NÃO EXISTA DERRORS.TXT
             ' GERA AUTOMATICAMENTE, GRAVE NESTE ARQUIVO O ERRO CORRENTE QUE ESTÁ SENDO PASSADO.

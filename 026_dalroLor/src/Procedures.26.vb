@@ -394,7 +394,7 @@ Partial Public Module Procedures
         End Try
     End Sub
 
-    Public Sub Informacao_Tabelas(ByVal Formulario As Form, ByVal Tabela As String, ByVal View As String)
+    Public Sub Informacao_Tabelas(ByVal Formulario As Form, ByVal Tabela As String, Optional ByVal View As String = "")
         Try
             ' Only frm_Cidades replaces the table and view passed in; other forms keep the
             ' arguments. The values are copied to Ds_Tabela and Ds_View before the message, so the

@@ -5,7 +5,7 @@ Partial Public Module Procedures
     ''' Prepares a search form's grid and toolbar, applies the user's saved order and keep-results
     ''' choice, shows it as a dialog, and afterwards disposes it unless results are to be kept.
     ''' </summary>
-    Public Sub Centra_Pesquisa(ByVal Formulario_Abrir As Form, ByVal Nome_Formulario As String, Optional ByVal X_Configurar_Grupo As Boolean = False, Optional manterNomeForm As Boolean = False)
+    Public Sub Centra_Pesquisa(ByVal Formulario_Abrir As Form, Optional ByVal Nome_Formulario As String = "", Optional ByVal X_Configurar_Grupo As Boolean = False, Optional manterNomeForm As Boolean = False)
 
         Try
 

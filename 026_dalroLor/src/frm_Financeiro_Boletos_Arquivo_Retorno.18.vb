@@ -1,5 +1,5 @@
 Imports Mivorio.Empresarial.ConexaoBd
-Imports Mivorio.Empresarial.Variaveis
+Imports dalroLor.Variaveis
 Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
     Inherits System.Windows.Forms.Form
 
@@ -113,18 +113,18 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
         conn_qserv.Tag_Exportacao = ""
         conn_qserv.frm_Pai_Principal = frm_Principal
         conn_qserv.CnBanco_Principal = Mivorio.Empresarial.ConexaoBd.CnBanco
-        conn_qserv.Codigo_Empresa_Principal = Mivorio.Empresarial.Variaveis.Codigo_Empresa
-        conn_qserv.Codigo_Filial_Principal = Mivorio.Empresarial.Variaveis.Codigo_Filial
-        conn_qserv.Codigo_Usuario_Principal = Mivorio.Empresarial.Variaveis.Codigo_Usuario
+        conn_qserv.Codigo_Empresa_Principal = dalroLor.Variaveis.Codigo_Empresa
+        conn_qserv.Codigo_Filial_Principal = dalroLor.Variaveis.Codigo_Filial
+        conn_qserv.Codigo_Usuario_Principal = dalroLor.Variaveis.Codigo_Usuario
         conn_qserv.ErrorProvider_Principal = frm_Principal.ErrorProvider
         conn_qserv.img_Menus_Principal = frm_Principal.img_Menus
         conn_qserv.sta_Menu_Principal = frm_Principal.sta_Menu
         conn_qserv.Loading_Principal = frm_Principal.Loading
         conn_qserv.User_DB_Principal = Mivorio.Empresarial.ConexaoBd.User_DB
         conn_qserv.Senha_DB_Principal = Mivorio.Empresarial.ConexaoBd.Senha_DB
-        conn_qserv.Ds_Database_Name_Principal = Mivorio.Empresarial.Variaveis.Ds_DatabaseName_Relatorio
-        conn_qserv.Ds_Server_Name_Principal = Mivorio.Empresarial.Variaveis.Ds_ServerName_Relatorio
-        conn_qserv.frm_Chamou_Principal = Mivorio.Empresarial.Variaveis.frm_Chamou
+        conn_qserv.Ds_Database_Name_Principal = dalroLor.Variaveis.Ds_DatabaseName_Relatorio
+        conn_qserv.Ds_Server_Name_Principal = dalroLor.Variaveis.Ds_ServerName_Relatorio
+        conn_qserv.frm_Chamou_Principal = dalroLor.Variaveis.frm_Chamou
 
         cBoletos = New jalneMex.Boleto(conn_qserv)
 

@@ -1,7 +1,7 @@
 Imports ADODB
 Imports Mivorio.Empresarial
-Imports Funcoes = Mivorio.Empresarial.Funcoes
-Imports Variaveis = Mivorio.Empresarial.Variaveis
+Imports Funcoes = dalroLor.Funcoes
+Imports Variaveis = dalroLor.Variaveis
 
 Partial Public Class frm_Financeiro_Renegociacao
     Inherits System.Windows.Forms.Form

@@ -3,7 +3,7 @@ Imports ADODB
 Imports System.Data.SqlClient
 Imports Mivorio.Empresarial
 Imports Mivorio.Empresarial.ConexaoBd
-Imports  Mivorio.Empresarial.Funcoes
+Imports  dalroLor.Funcoes
 
 
 Public Class frm_NotaFiscal_Entrada_Conferencia
@@ -913,7 +913,7 @@ Public Class frm_NotaFiscal_Entrada_Conferencia
                 .CursorLocation = CursorLocationEnum.adUseClient
             End With
             Dim Ds_Configuracao_Usuario As New DataSet
-            Ds_Configuracao_Usuario = Mivorio.Empresarial.Funcoes.Get_Configuracoes_Usuario
+            Ds_Configuracao_Usuario = dalroLor.Funcoes.Get_Configuracoes_Usuario
 
             If Ds_Configuracao_Usuario.Tables.Count > 0 Then
                 If Ds_Configuracao_Usuario.Tables(0).Rows.Count > 0 Then

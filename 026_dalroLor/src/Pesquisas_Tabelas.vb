@@ -1,0 +1,111 @@
+' The table searches that 026's screens open and no file held, each over the shared search screen
+' Pesquisa_Tabela: its title, table, code and description columns, and the caller's field it fills
+' when the button it was opened from names none.
+
+''' <summary>Companies (TBL_EMPRESAS): btn_Empresa of the screens, frm_Empresa's own search.</summary>
+Public Class frm_PesqEmpresa
+    Inherits Pesquisa_Tabela
+    Public Sub New()
+        MyBase.New("Pesquisa de Empresas", "TBL_EMPRESAS", "CD_EMPRESA", "DS_EMPRESA", "Empresa")
+    End Sub
+End Class
+
+''' <summary>Accounting tables (TBL_CONTABIL_TABELA_CONTABIL): txt_TabelaContabil of the screens.</summary>
+Public Class frm_PesqTabela_Contabil
+    Inherits Pesquisa_Tabela
+    Public Sub New()
+        MyBase.New("Pesquisa de Tabelas Contábeis", "TBL_CONTABIL_TABELA_CONTABIL", "CD_TABELA_CONTABIL", "DS_TABELA_CONTABIL", "TabelaContabil")
+    End Sub
+End Class
+
+''' <summary>Cities (TBL_ENDERECO_CIDADES): txt_Cidade; valorPesquisar carries the name typed.</summary>
+Public Class frm_PesqCidade
+    Inherits Pesquisa_Tabela
+    Public Sub New()
+        MyBase.New("Pesquisa de Cidades", "TBL_ENDERECO_CIDADES", "CD_CIDADE", "DS_CIDADE", "Cidade")
+    End Sub
+End Class
+
+''' <summary>Cost centres (TBL_CUSTOS_CENTRO_CUSTOS): txt_Centro_Custo and its suffixed fields.</summary>
+Public Class frm_PesqCentro_Custos
+    Inherits Pesquisa_Tabela
+    Public Sub New()
+        MyBase.New("Pesquisa de Centros de Custos", "TBL_CUSTOS_CENTRO_CUSTOS", "CD_CENTRO_CUSTO", "DS_CENTRO_CUSTO", "Centro_Custo")
+    End Sub
+End Class
+
+''' <summary>Management accounts (TBL_CONTABIL_PLANO_CONTAS_GERENCIAL): txt_Conta_Gerencial and its suffixed fields.</summary>
+Public Class frm_PesqContabil_Plano_Contas_Gerencial
+    Inherits Pesquisa_Tabela
+    Public Sub New()
+        MyBase.New("Pesquisa de Contas Gerenciais", "TBL_CONTABIL_PLANO_CONTAS_GERENCIAL", "CD_CONTA_GERENCIAL", "DS_CONTA_GERENCIAL", "Conta_Gerencial")
+    End Sub
+End Class
+
+''' <summary>Material subgroups (TBL_MATERIAIS_SUBGRUPO): txt_SubGrupo.</summary>
+Public Class frm_PesqMateriais_SubGrupo
+    Inherits Pesquisa_Tabela
+    Public Sub New()
+        MyBase.New("Pesquisa de SubGrupos", "TBL_MATERIAIS_SUBGRUPO", "CD_SUBGRUPO", "DS_SUBGRUPO", "SubGrupo")
+    End Sub
+End Class
+
+''' <summary>Invoice series of the branches (TBL_EMPRESAS_FILIAIS_SERIE_NOTAS): txt_SerieNF, txt_Serie_Padrao_NF...</summary>
+Public Class frm_PesqFilial_Serie_NF
+    Inherits Pesquisa_Tabela
+    Public Sub New()
+        MyBase.New("Pesquisa de Séries de Notas Fiscais", "TBL_EMPRESAS_FILIAIS_SERIE_NOTAS", "CD_SERIE", "DS_SERIE", "SerieNF")
+    End Sub
+    Public WriteOnly Property frmControleEntrega As frm_ControleEntrega
+        Set(value As frm_ControleEntrega)
+            Chamou_Informado = value
+        End Set
+    End Property
+    Public WriteOnly Property frmControleEntregaMontagemCarga As frm_ControleEntregaMontagemCarga
+        Set(value As frm_ControleEntregaMontagemCarga)
+            Chamou_Informado = value
+        End Set
+    End Property
+End Class
+
+''' <summary>Services, the materials marked X_SERVICO (TBL_MATERIAIS): txt_Servico, txt_Produto.</summary>
+Public Class frm_PesqServicos
+    Inherits Pesquisa_Tabela
+    Public Sub New()
+        MyBase.New("Pesquisa de Serviços", "TBL_MATERIAIS", "CD_MATERIAL", "DS_MATERIAL", "Servico", "X_SERVICO = 1")
+    End Sub
+End Class
+
+''' <summary>Price tables (TBL_TABELA_PRECOS): txt_Tabela_Preco.</summary>
+Public Class frm_PesqTabela_Preco
+    Inherits Pesquisa_Tabela
+    Public Sub New()
+        MyBase.New("Pesquisa de Tabelas de Preços", "TBL_TABELA_PRECOS", "CD_TABELA_PRECO", "DS_TABELA_PRECO", "Tabela_Preco")
+    End Sub
+    Public WriteOnly Property frmRelFaturamento As frm_Rel_Faturamento
+        Set(value As frm_Rel_Faturamento)
+            Chamou_Informado = value
+        End Set
+    End Property
+End Class
+
+''' <summary>Material groups (TBL_MATERIAIS_GRUPO): txt_Grupo.</summary>
+Public Class frm_PesqMateriais_Grupo
+    Inherits Pesquisa_Tabela
+    Public Sub New()
+        MyBase.New("Pesquisa de Grupos", "TBL_MATERIAIS_GRUPO", "CD_GRUPO", "DS_GRUPO", "Grupo")
+    End Sub
+End Class
+
+''' <summary>Carriers' vehicles (TBL_ENTIDADES_VEICULOS): txt_Veiculo.</summary>
+Public Class frm_PesqTransportador_Veiculos
+    Inherits Pesquisa_Tabela
+    Public Sub New()
+        MyBase.New("Pesquisa de Veículos", "TBL_ENTIDADES_VEICULOS", "CD_VEICULO", "DS_VEICULO", "Veiculo")
+    End Sub
+    Public WriteOnly Property frmFechamentoEntrega As frm_ControleEntregaFechamentoCarga
+        Set(value As frm_ControleEntregaFechamentoCarga)
+            Chamou_Informado = value
+        End Set
+    End Property
+End Class
