@@ -109,3 +109,115 @@ Public Class frm_PesqTransportador_Veiculos
         End Set
     End Property
 End Class
+
+''' <summary>Lots (TBL_LOTES): txt_Lote.</summary>
+Public Class frm_PesqLotes
+    Inherits Pesquisa_Tabela
+    Public Sub New()
+        MyBase.New("Pesquisa de Lotes", "TBL_LOTES", "CD_LOTE", "DS_LOTE", "Lote")
+    End Sub
+End Class
+
+''' <summary>Delivery terms (TBL_PRAZO_ENTREGA): txt_Prazo_Entrega.</summary>
+Public Class frm_PesqPrazo_Entrega
+    Inherits Pesquisa_Tabela
+    Public Sub New()
+        MyBase.New("Pesquisa de Prazos de Entrega", "TBL_PRAZO_ENTREGA", "CD_PRAZO_ENTREGA", "DS_PRAZO_ENTREGA", "Prazo_Entrega")
+    End Sub
+End Class
+
+''' <summary>Item types (TBL_MATERIAIS_TIPO_ITEM): txt_Tipo_Item.</summary>
+Public Class frm_PesqMateriais_Tipo_Item
+    Inherits Pesquisa_Tabela
+    Public Sub New()
+        MyBase.New("Pesquisa de Tipos de Item", "TBL_MATERIAIS_TIPO_ITEM", "CD_TIPOITEM", "DS_TIPOITEM", "Tipo_Item")
+    End Sub
+End Class
+
+''' <summary>Bank-slip agreements (TBL_FINANCEIRO_BOLETOS_CONVENIOS): txt_Convenio.</summary>
+Public Class frm_PesqFinanceiro_Boletos_Convenios
+    Inherits Pesquisa_Tabela
+    Public Sub New()
+        MyBase.New("Pesquisa de Convênios de Boletos", "TBL_FINANCEIRO_BOLETOS_CONVENIOS", "CD_CONVENIO", "DS_CONVENIO", "Convenio")
+    End Sub
+End Class
+
+''' <summary>Statuses (TBL_STATUS_GLOBAL): txt_Status.</summary>
+Public Class frm_PesqStatus_Global
+    Inherits Pesquisa_Tabela
+    Public Sub New()
+        MyBase.New("Pesquisa de Status", "TBL_STATUS_GLOBAL", "CD_STATUS", "DS_STATUS", "Status")
+    End Sub
+End Class
+
+''' <summary>Point-of-sale printers (TBL_PDV_IMPRESSORAS): txt_Impressora.</summary>
+Public Class frm_PesqPDV_Impressoras
+    Inherits Pesquisa_Tabela
+    Public Sub New()
+        MyBase.New("Pesquisa de Impressoras", "TBL_PDV_IMPRESSORAS", "CD_IMPRESSORA", "DS_IMPRESSORA", "Impressora")
+    End Sub
+End Class
+
+''' <summary>Stock locations (TBL_MATERIAIS_LOCALIZACAO_ESTOQUE): txt_Localizacao.</summary>
+Public Class frm_PesqMateriais_Localizacao_Estoque
+    Inherits Pesquisa_Tabela
+    Public Sub New()
+        MyBase.New("Pesquisa de Localizações de Estoque", "TBL_MATERIAIS_LOCALIZACAO_ESTOQUE", "CD_LOCALIZACAO", "DS_LOCALIZACAO", "Localizacao")
+    End Sub
+End Class
+
+''' <summary>Service list items (TBL_SERVICOS_LISTA_SERVICOS): txt_Lista_Servico.</summary>
+Public Class frm_PesqServicos_Lista_Servicos
+    Inherits Pesquisa_Tabela
+    Public Sub New()
+        MyBase.New("Pesquisa da Lista de Serviços", "TBL_SERVICOS_LISTA_SERVICOS", "CD_LISTA", "DS_SERVICO_LISTA", "Lista_Servico")
+    End Sub
+End Class
+
+''' <summary>NF-e cancellation reasons (TBL_NFE_MOTIVOS_CANCELAMENTO): txt_Motivo.</summary>
+Public Class frm_PesqNFe_Motivos_Cancelamento
+    Inherits Pesquisa_Tabela
+    Public Sub New()
+        MyBase.New("Pesquisa de Motivos de Cancelamento", "TBL_NFE_MOTIVOS_CANCELAMENTO", "CD_MOTIVO", "DS_MOTIVO", "Motivo")
+    End Sub
+End Class
+
+''' <summary>Agreements (TBL_CONVENIOS): txt_Convenio.</summary>
+Public Class frm_PesqConvenios
+    Inherits Pesquisa_Tabela
+    Public Sub New()
+        MyBase.New("Pesquisa de Convênios", "TBL_CONVENIOS", "CD_CONVENIO", "DS_CONVENIO", "Convenio")
+    End Sub
+End Class
+
+''' <summary>Competitors (TBL_CONCORRENTES): txt_Concorrente.</summary>
+Public Class frm_PesqConcorrentes
+    Inherits Pesquisa_Tabela
+    Public Sub New()
+        MyBase.New("Pesquisa de Concorrentes", "TBL_CONCORRENTES", "CD_CONCORRENTE", "DS_CONCORRENTE", "Concorrente")
+    End Sub
+End Class
+
+''' <summary>CFOP codes (TBL_CFOP): txt_CFOP.</summary>
+Public Class frm_PesqCFOP
+    Inherits Pesquisa_Tabela
+    Public Sub New()
+        MyBase.New("Pesquisa de CFOP", "TBL_CFOP", "CD_CFOP", "DS_NATUREZA_OPERACAO", "CFOP")
+    End Sub
+End Class
+
+''' <summary>Sub-departments (TBL_SUBDEPARTAMENTOS): txt_SubDepartamento.</summary>
+Public Class frm_PesqSubDepartamentos
+    Inherits Pesquisa_Tabela
+    Public Sub New()
+        MyBase.New("Pesquisa de SubDepartamentos", "TBL_SUBDEPARTAMENTOS", "CD_SUBDEPARTAMENTO", "DS_SUBDEPARTAMENTO", "SubDepartamento")
+    End Sub
+End Class
+
+''' <summary>Central-bank bank codes (TBL_FINANCEIRO_CONTA_CORRENTE_BACEN): txt_Bacen.</summary>
+Public Class frm_PesqFinanceiro_Conta_Corrente_Bacen
+    Inherits Pesquisa_Tabela
+    Public Sub New()
+        MyBase.New("Pesquisa de Bancos (Bacen)", "TBL_FINANCEIRO_CONTA_CORRENTE_BACEN", "CD_BACEN", "DS_BANCO", "Bacen")
+    End Sub
+End Class

@@ -34,6 +34,16 @@ namespace Mivorio.Empresarial.BD.Tabelas.Faturamento.Pedidos
 
 namespace Mivorio.Empresarial.BD.Tabelas
 {
+    public partial class Entidade
+    {
+        [Column("X_FUNCIONARIO")]
+        public bool Funcionario { get; set; }
+
+        /// <summary>The supplier's withheld taxes come off the entry invoice's total.</summary>
+        [Column("X_DESCONTAR_RETENCAO_FORNECEDOR_TOTAL_NF")]
+        public bool DescontarRetencaoFornecedorTotalNota { get; set; }
+    }
+
     public partial class NotaCompra
     {
         /// <summary>The purchase order the entry invoice was imported from, if any.</summary>

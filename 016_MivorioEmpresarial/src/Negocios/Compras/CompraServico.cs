@@ -1,11 +1,12 @@
 using System.Linq;
 using LinqToDB;
+using LinqToDB.Data;
 using Mivorio.Empresarial.BD;
 using Mivorio.Empresarial.BD.Tabelas;
 
 namespace Mivorio.Empresarial.Negocios.Compras
 {
-    /// <summary>Purchases of the company and branch: entry invoices (TBL_COMPRAS_NOTAFISCAL_ENTRADA) and their items.</summary>
+    /// <summary>Purchases of the company and branch: entry invoices (TBL_COMPRAS_NOTAFISCAL_ENTRADA), their items and serial numbers.</summary>
     public class CompraServico
     {
         private readonly BancoContextoBase _contexto;
@@ -23,6 +24,18 @@ namespace Mivorio.Empresarial.Negocios.Compras
         public NotaCompra ObterNotaCompra(int codigoLancamento)
         {
             return _contexto.GetTable<NotaCompra>().FirstOrDefault(x => x.Codigo == codigoLancamento);
+        }
+
+        /// <summary>
+        /// A serial number the entry invoice brought in (TBL_COMPRAS_NOTAFISCAL_ENTRADA_ITENS_NUMEROS_SERIE) already went
+        /// out on a sales invoice (TBL_NOTAS_FATURAMENTO_ITENS_NUMEROS_SERIE, same material); the entry may then not be cancelled.
+        /// </summary>
+        public bool BuscaRelacaoDeEntradaComVendaPorNumeroSerie(int codigoEntrada)
+        {
+            return _contexto.Consultar<int>(
+                "SELECT COUNT(*) FROM TBL_COMPRAS_NOTAFISCAL_ENTRADA_ITENS_NUMEROS_SERIE E WHERE E.CD_ENTRADA = @entrada AND EXISTS " +
+                "(SELECT 1 FROM TBL_NOTAS_FATURAMENTO_ITENS_NUMEROS_SERIE V WHERE V.DS_NR_SERIE = E.DS_NR_SERIE AND V.CD_MATERIAL = E.CD_MATERIAL)",
+                new DataParameter("entrada", codigoEntrada)).First() > 0;
         }
 
         /// <summary>

@@ -15,7 +15,7 @@ namespace Mivorio.Empresarial.Negocios.Faturamento
     /// </summary>
     public class LancamentoServico<T>
     {
-        /// <summary>The documents' tables and keys, by the name of their entity type.</summary>
+        /// <summary>The documents' tables and keys (as the copy screens' own SQL names them), by the name of their entity type; other types by their mapping.</summary>
         private static readonly Dictionary<string, (string Tabela, string Chave)> Tabelas = new Dictionary<string, (string, string)>
         {
             { "NotaFiscal", ("TBL_NOTAS_FATURAMENTO", "CD_LANCAMENTO") },
@@ -25,6 +25,9 @@ namespace Mivorio.Empresarial.Negocios.Faturamento
             { "TituloReceber", ("TBL_FINANCEIRO_TITULOS_ARECEBER", "CD_LANCAMENTO") },
             { "ChequeEmitido", ("TBL_FINANCEIRO_CHEQUES_EMITIDOS", "CD_LANCAMENTO") },
             { "ChequeRecebido", ("TBL_FINANCEIRO_CHEQUES_RECEBIDOS", "CD_LANCAMENTO") },
+            { "ContaCorrenteTransferencia", ("TBL_FINANCEIRO_CONTA_CORRENTE_TRANSFERENCIAS", "CD_TRANSFERENCIA") },
+            { "LancamentoDiario", ("TBL_FINANCEIRO_CONTA_CORRENTE_LANCAMENTOS_DIARIOS", "CD_LANCAMENTO") },
+            { "Requisicao", ("TBL_REQUISICAO", "CD_REQUISICAO") },
         };
 
         private readonly IRepositorioBase _repositorio;

@@ -38,5 +38,10 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Resources.Class
         public Obra Obra { get; set; }
         public IntermediarioServico IntermediarioServico { get; set; }
         public PrestadorServico PrestadorServico { get; set; } = new PrestadorServico();
+        /// <summary>
+        /// Marcado pelo faturamento quando a natureza de estoque da nota usa a tributação de ISSQN
+        /// "1". Nenhum provedor desta biblioteca o lê.
+        /// </summary>
+        public bool UsaTributacaoISSQNNfse1 { get; set; }
     }
 }
