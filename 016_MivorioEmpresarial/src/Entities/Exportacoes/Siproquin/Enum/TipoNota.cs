@@ -1,0 +1,9 @@
+namespace Mivorio.Empresarial.Entities.Exportacoes.Siproquin.Enum
+{
+    /// <summary>Direction of a note, as the Siproquin export and the carrier check (ValidarTransportador) take it.</summary>
+    public enum TipoNota
+    {
+        Entrada = 0,
+        Saida = 1
+    }
+}
