@@ -136,25 +136,33 @@ Public MustInherit Class Pesquisa_Tabela
     End Function
 
     ''' <summary>
-    ''' The caller's field for the code: the text box the search was opened from, the text box of the
-    ''' button it was opened from (btn_Empresa: txt_Empresa), or txt_ + Campo_Destino + frm_Nome's suffix.
+    ''' The caller's field for the code: the text box of the button the search was opened from
+    ''' (btn_Empresa: txt_Empresa), the text box it was opened from when that is this search's field
+    ''' (txt_Cidade_Validating), else txt_ + Campo_Destino (+ frm_Nome's suffix).
     ''' </summary>
     Private Function Campo_Chamou(ByVal Chamou As Form) As Control
         Dim Ativo As Control = Chamou.ActiveControl
         Do While TypeOf Ativo Is ContainerControl AndAlso CType(Ativo, ContainerControl).ActiveControl IsNot Nothing
             Ativo = CType(Ativo, ContainerControl).ActiveControl
         Loop
-        If TypeOf Ativo Is TextBoxBase Then Return Ativo
+        Dim Sufixo As String = Mid(If(frm_Nome, ""), Chamou.Name.Length + 1)
 
-        Dim Nomes As New List(Of String)
-        If Ativo IsNot Nothing AndAlso Ativo.Name.StartsWith("btn", StringComparison.OrdinalIgnoreCase) Then Nomes.Add("txt" & Ativo.Name.Substring(3))
-        Nomes.Add("txt_" & Campo_Destino & Mid(If(frm_Nome, ""), Chamou.Name.Length + 1))
-        Nomes.Add("txt_" & Campo_Destino)
-        For Each Nome As String In Nomes
+        If Ativo IsNot Nothing AndAlso Ativo.Name.StartsWith("btn", StringComparison.OrdinalIgnoreCase) Then
+            Dim Achados() As Control = Chamou.Controls.Find("txt" & Ativo.Name.Substring(3), True)
+            If Achados.Length > 0 Then Return Achados(0)
+        End If
+        If TypeOf Ativo Is TextBoxBase AndAlso (Nome_Simples(Ativo.Name).Contains(Nome_Simples(Campo_Destino)) OrElse
+                                                (Sufixo <> "" AndAlso Nome_Simples(Ativo.Name).Contains(Nome_Simples(Sufixo)))) Then Return Ativo
+
+        For Each Nome As String In {"txt_" & Campo_Destino & Sufixo, "txt_" & Campo_Destino}
             Dim Achados() As Control = Chamou.Controls.Find(Nome, True)
             If Achados.Length > 0 Then Return Achados(0)
         Next
         Return Nothing
+    End Function
+
+    Private Shared Function Nome_Simples(ByVal Nome As String) As String
+        Return Nome.Replace("_", "").ToUpperInvariant()
     End Function
 
     Private Sub Selecionar()

@@ -221,3 +221,75 @@ Public Class frm_PesqFinanceiro_Conta_Corrente_Bacen
         MyBase.New("Pesquisa de Bancos (Bacen)", "TBL_FINANCEIRO_CONTA_CORRENTE_BACEN", "CD_BACEN", "DS_BANCO", "Bacen")
     End Sub
 End Class
+
+''' <summary>Quotes (SEL_ORCAMENTOS): frm_Orcamentos' own search (Codigo_Pesquisado), txtOrcamento.</summary>
+Public Class frm_PesqOrcamentos
+    Inherits Pesquisa_Tabela
+    Public Sub New()
+        MyBase.New("Pesquisa de Orçamentos", "SEL_ORCAMENTOS", "CD_ORCAMENTO", "DS_ENTIDADE", "Orcamento")
+    End Sub
+End Class
+
+''' <summary>Production orders (SEL_ORDEM_PRODUCAO): txt_Ordem_Producao, frm_Ordem_Producao's own search.</summary>
+Public Class frm_PesqOrdem_Producao
+    Inherits Pesquisa_Tabela
+    Public Sub New()
+        MyBase.New("Pesquisa de Ordens de Produção", "SEL_ORDEM_PRODUCAO", "CD_ENTRADA", "DS_ENTIDADE", "Ordem_Producao")
+    End Sub
+End Class
+
+''' <summary>Purchase requests (TBL_COMPRAS_SOLICITACAO): txt_Solicitacao, frm_Compras_Solicitacao's own search.</summary>
+Public Class frm_PesqCompras_Solicitacao
+    Inherits Pesquisa_Tabela
+    Public Sub New()
+        MyBase.New("Pesquisa de Solicitações de Compra", "TBL_COMPRAS_SOLICITACAO", "CD_SOLICITACAO", "DS_SOLICITANTE", "Solicitacao")
+    End Sub
+End Class
+
+''' <summary>Purchase quotations (SEL_COMPRAS_COTACAO): txt_Cotacao, frm_Compras_Cotacao's own search.</summary>
+Public Class frm_PesqCompras_Cotacao
+    Inherits Pesquisa_Tabela
+    Public Sub New()
+        MyBase.New("Pesquisa de Cotações de Compra", "SEL_COMPRAS_COTACAO", "CD_COTACAO", "DS_FORNECEDOR", "Cotacao")
+    End Sub
+End Class
+
+''' <summary>Management contracts (SEL_CONTRATOS_GESTAO): txt_Contrato, frm_Contratos_Gestao's own search.</summary>
+Public Class frm_PesqContratos_Gestao
+    Inherits Pesquisa_Tabela
+    Public Sub New()
+        MyBase.New("Pesquisa de Contratos", "SEL_CONTRATOS_GESTAO", "CD_CONTRATO", "DS_ENTIDADE", "Contrato")
+    End Sub
+End Class
+
+''' <summary>Loads (SEL_CARGAS): txt_Carga.</summary>
+Public Class frm_PesqCargas
+    Inherits Pesquisa_Tabela
+    Public Sub New()
+        MyBase.New("Pesquisa de Cargas", "SEL_CARGAS", "CD_CARGA", "DS_ROTA", "Carga")
+    End Sub
+End Class
+
+''' <summary>Sintegra documents (TBL_SINTEGRA_DOCUMENTOS): txt_Sintegra.</summary>
+Public Class frm_PesqSintegra
+    Inherits Pesquisa_Tabela
+    Public Sub New()
+        MyBase.New("Pesquisa de Documentos Sintegra", "TBL_SINTEGRA_DOCUMENTOS", "CD_SINTEGRA", "DS_SINTEGRA", "Sintegra")
+    End Sub
+End Class
+
+''' <summary>Requisitions (SEL_REQUISICAO): frm_Requisicao's own search (Codigo_Pesquisado).</summary>
+Public Class frm_PesqRequisicao
+    Inherits Pesquisa_Tabela
+    Public Sub New()
+        MyBase.New("Pesquisa de Requisições", "SEL_REQUISICAO", "CD_REQUISICAO", "DS_ENTIDADE", "Requisicao")
+    End Sub
+End Class
+
+''' <summary>Account types (TBL_FINANCEIRO_CONTA_CORRENTE_TIPOS): txt_Tipo, txt_Tipo_Conta_Corrente.</summary>
+Public Class frm_PesqFinanceiro_Conta_Corrente_Tipos
+    Inherits Pesquisa_Tabela
+    Public Sub New()
+        MyBase.New("Pesquisa de Tipos de Conta Corrente", "TBL_FINANCEIRO_CONTA_CORRENTE_TIPOS", "CD_TIPO", "DS_TIPO", "Tipo")
+    End Sub
+End Class
