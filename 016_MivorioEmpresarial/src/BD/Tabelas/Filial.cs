@@ -4,7 +4,7 @@ namespace Mivorio.Empresarial.BD.Tabelas
 {
     /// <summary>Branch of a company (TBL_EMPRESAS_FILIAIS).</summary>
     [Table("TBL_EMPRESAS_FILIAIS")]
-    public class Filial
+    public partial class Filial
     {
         [Column("CD_FILIAL"), PrimaryKey]
         public int Codigo { get; set; }

@@ -14,5 +14,10 @@ namespace Mivorio.Empresarial.Entities.Faturamento
         public decimal? MargemSituacaoTributaria { get; set; }
 
         public decimal? PercentualReducaoIcms { get; set; }
+
+        public decimal? PercentualReducaoIcmsSt { get; set; }
+
+        /// <summary>The grid item's note, added to the document's important notes.</summary>
+        public string Observacoes { get; set; }
     }
 }

@@ -4,7 +4,7 @@ namespace Mivorio.Empresarial.Entities.Materiais
 {
     /// <summary>A material (TBL_MATERIAIS) with the settings the sales and stock screens read (026's frm_Materiais columns).</summary>
     [Table("TBL_MATERIAIS")]
-    public class Material
+    public partial class Material
     {
         [Column("CD_MATERIAL"), PrimaryKey]
         public long Codigo { get; set; }

@@ -8,7 +8,7 @@ namespace Mivorio.Empresarial.Entities.Usuarios
     /// password ciphered with CriptografiaServico.Cifra.
     /// </summary>
     [Table("TBL_USUARIOS")]
-    public class Usuario
+    public partial class Usuario
     {
         [Column("CD_CODUSUARIO"), PrimaryKey, Identity]
         public int Codigo { get; set; }

@@ -33,7 +33,7 @@ namespace Mivorio.Empresarial.Negocios.Faturamento
 
             var sql = "SELECT GI.CD_CME_SAIDA AS CodigoCmeSaida, CME.DS_CME AS DescricaoCmeSaida, GI.NR_ALIQUOTA_ICMS AS AliquotaIcms, " +
                       "GI.NR_ALIQUOTA_ICMS_SUBSTITUTO AS AliquotaIcmsSubstituto, GI.NR_MARGEM_SITUACAO_TRIBUTARIA AS MargemSituacaoTributaria, " +
-                      "GI.NR_PERCENTUAL_RED_ICMS AS PercentualReducaoIcms " +
+                      "GI.NR_PERCENTUAL_RED_ICMS AS PercentualReducaoIcms, GI.NR_PERCENTUAL_RED_ICMSST AS PercentualReducaoIcmsSt, GI.DS_OBSERVACOES AS Observacoes " +
                       $"FROM {documento} D " +
                       "INNER JOIN TBL_ENTIDADES E ON E.CD_ENTIDADE = D.CD_ENTIDADE " +
                       "INNER JOIN TBL_ENDERECO_CIDADES C ON C.CD_CIDADE = E.CD_CIDADE " +

@@ -12,7 +12,7 @@ namespace Mivorio.Empresarial.Negocios.Fcp
     /// (TBL_ENDERECO_ESTADOS.NR_PERCENTUAL_FCP) on the item's total (FCP) and, for items with ICMS-ST, on the
     /// ST base (FCP-ST).
     /// </summary>
-    public class FcpServico
+    public partial class FcpServico
     {
         private static readonly Dictionary<OrigemLancamento, (string Tabela, string Chave)> Itens = new Dictionary<OrigemLancamento, (string, string)>
         {

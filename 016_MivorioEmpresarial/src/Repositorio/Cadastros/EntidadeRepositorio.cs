@@ -14,7 +14,8 @@ namespace Mivorio.Empresarial.Repositorio.Cadastros
         private const string ColunasEntidade =
             "CD_ENTIDADE AS Codigo, DS_NOME AS Nome, NR_CPFCNPJ AS NumeroCPFCNPJ, NR_CPFCNPJSEM_FORMATACAO AS NumeroCPFCNPJSemFormatacao, " +
             "DS_ENDERECO AS Endereco, NR_ENDERECO AS NumeroEndereco, DS_COMPLEMENTO AS DescricaoComplemento, DS_BAIRRO AS Bairro, DS_CEP AS CEP, " +
-            "DS_TELEFONE AS Telefone, CD_CIDADE AS CodigoCidade, CD_CLASSIFICACAO AS CodigoClassificacao";
+            "DS_TELEFONE AS Telefone, CD_CIDADE AS CodigoCidade, CD_CLASSIFICACAO AS CodigoClassificacao, DS_NOME_FANTASIA AS NomeFantasia, " +
+            "DS_LOGRADOURO AS Logradouro, DS_EMAIL AS Email, DS_INSCRICAO_ESTADUAL AS InscricaoEstadual, DS_INSCRICAO_MUNICIPAL AS InscricaoMunicipal, X_ATIVO AS Ativo";
 
         private sealed class Endereco
         {

@@ -11,7 +11,7 @@ namespace Mivorio.Empresarial.Repositorio.ConfiguracoesEmpresa
     /// The companies (TBL_EMPRESAS). It stands in Repositorio.ConfiguracoesEmpresa, where some callers name it:
     /// a namespace Repositorio.Empresa would hide the Empresa table class from every file that imports Repositorio.
     /// </summary>
-    public class EmpresaRepositorio
+    public partial class EmpresaRepositorio
     {
         private sealed class Configuracao
         {

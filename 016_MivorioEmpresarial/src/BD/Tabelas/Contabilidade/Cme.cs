@@ -7,7 +7,7 @@ namespace Mivorio.Empresarial.BD.Tabelas.Contabilidade
     /// frm_CME saves (X_ICMS_CONTRIBUINTE, X_ICMS_NAO_CONTRIBUINTE) and the IBS/CBS rules.
     /// </summary>
     [Table("TBL_CME")]
-    public class Cme
+    public partial class Cme
     {
         [Column("CD_CME"), PrimaryKey]
         public double CodigoCme { get; set; }

@@ -1,0 +1,12 @@
+using System;
+using LinqToDB.Mapping;
+
+namespace Mivorio.Empresarial.BD.Tabelas
+{
+    /// <summary>The quantity checked at the invoice's product conference (TBL_NOTAS_FATURAMENTO_ITENS.NR_QUANTIDADE_CONFERIDA).</summary>
+    public partial class NotaFiscalItens
+    {
+        [Column("NR_QUANTIDADE_CONFERIDA")]
+        public decimal? QuantidadeConferida { get; set; }
+    }
+}

@@ -1,0 +1,24 @@
+using System;
+using LinqToDB.Mapping;
+
+namespace Mivorio.Empresarial.BD.Tabelas
+{
+    /// <summary>The document type's columns 026's screens read (its own SQL on TBL_TIPO_DOCUMENTOS).</summary>
+    public partial class TipoDocumento
+    {
+        [Column("CD_TIPO_DEVOLUCAO")]
+        public int? CodigoTipoDevolucao { get; set; }
+
+        [Column("X_SOMA_FRETE_ADIANTAMENTO")]
+        public bool SomarFreteAdiantamento { get; set; }
+
+        [Column("X_TRANSFERENCIA")]
+        public bool Transferencia { get; set; }
+
+        [Column("DS_TIPODOCUMENTO")]
+        public string DescricaoDocumento { get; set; }
+
+        [Column("X_ATIVO")]
+        public bool Ativo { get; set; }
+    }
+}

@@ -1,0 +1,18 @@
+using LinqToDB.Mapping;
+
+namespace Mivorio.Empresarial.Repositorio.Financeiro
+{
+    /// <summary>
+    /// The instalment surcharge of a payment method (TBL_FINANCEIRO_FORMAS_PAGAMENTO: a fixed value
+    /// or a percentage added to the instalments), as the quotation's instalment adjustment reads it.
+    /// </summary>
+    [Table("TBL_FINANCEIRO_FORMAS_PAGAMENTO")]
+    public class FinanceiroFormasPagamento
+    {
+        [Column("VL_ADICIONAL_PARCELAS")]
+        public decimal vlAdicionalParcelas { get; set; }
+
+        [Column("PR_ADICIONAL_PARCELAS")]
+        public decimal prAdicionalParcelas { get; set; }
+    }
+}
