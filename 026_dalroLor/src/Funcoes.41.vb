@@ -155,7 +155,7 @@ Partial Module Funcoes
             End If
 
             For Each item In listaItens
-                fcpServico.CalcularImpostosFcpFcpSt(item.cdLancamento, item.cdItem, item.cdMaterial, item.cdCme, codigoCliente, Mivorio.Empresarial.Negocios.Fcp.Enum.OrigemLancamento.Nota, cabecalho)
+                fcpServico.CalcularImpostosFcpFcpSt(item.cdLancamento, item.cdItem, item.cdMaterial, item.cdCme, codigoCliente, Mivorio.Empresarial.Negocios.Fcp.Enum.OrigemLancamento.NotaFaturamento, cabecalho)
             Next
 
             GravarMD5($"CD_LANCAMENTO = {lancamento}", "TBL_NOTAS_FATURAMENTO", "")

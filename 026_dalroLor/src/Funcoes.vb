@@ -346,7 +346,7 @@ Partial Public Module Funcoes
         Atualizar_Menu_Status(mensagemStatus)
 
 
-        Dim pagamentoNFServico = New PagamentoLancamentoServico(origem, TipoPagamento.NotaFiscal, codigoLancamento)
+        Dim pagamentoNFServico = New PagamentoLancamentoServico(origem, TipoPagamento.Receber, codigoLancamento)
 
         Dim repositorio = New FinanceiroRepositorio(RepositorioBaseEmpresarial.ObterInstancia)
         Dim formaPagamento = repositorio.ObterFormaPagamento(pagamentoNFServico.Lancamento.CodigoFormaPagamento)

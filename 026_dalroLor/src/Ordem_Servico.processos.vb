@@ -129,7 +129,7 @@ Partial Public Class frm_Ordem_Servico
 
     Private Sub CopiarPagamentosNotaVendaGerada(codigoNota As Integer)
 
-        Dim _pagamentoLancamentoServico As Negocios.Faturamento.PagamentoLancamentoServico = New Negocios.Faturamento.PagamentoLancamentoServico(Entities.Faturamento.OrigemPagamento.OrdemServico, Entities.Faturamento.Enumeradores.TipoPagamento.Saida, txt_Codigo.Text)
+        Dim _pagamentoLancamentoServico As Negocios.Faturamento.PagamentoLancamentoServico = New Negocios.Faturamento.PagamentoLancamentoServico(Entities.Faturamento.OrigemPagamento.OrdemServico, Entities.Faturamento.Enumeradores.TipoPagamento.Pagar, txt_Codigo.Text)
 
         ' When a different document was searched earlier, payments are copied to both the new note
         ' and that document.

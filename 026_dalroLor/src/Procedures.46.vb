@@ -66,8 +66,8 @@ Partial Public Module Procedures
 
             If RsLancamentosSerie.RecordCount > 0 Then
                 numeroChaveAcesso = Trim(RsLancamentosSerie.Fields("NR_CHAVE_NFE").Value)
-                ' E0_Sem_Status is passed to ToEnum as the fallback for the stored status code.
-                statusNfeRetorno = Trim(RsLancamentosSerie.Fields("CD_STATUS_NFE").Value).ToInt.ToEnum(Enums.Faturamento.EStatusNfe.E0_Sem_Status).Value
+                ' NaoEnviada is passed to ToEnum as the fallback for the stored status code.
+                statusNfeRetorno = Trim(RsLancamentosSerie.Fields("CD_STATUS_NFE").Value).ToInt.ToEnum(Enums.Faturamento.EStatusNfe.NaoEnviada).Value
             End If
             RsLancamentosSerie.Close()
 

@@ -10,52 +10,12 @@ Namespace Global.nMivorio.TabOrder
 
         ''' <summary>
         ''' None leaves the designer's order. AcrossFirst goes row by row, left to right; DownFirst
-        ''' goes column by column, top to bottom. The other names are the ones the screens use for
-        ''' the same three orders.
+        ''' goes column by column, top to bottom.
         ''' </summary>
         Public Enum TabScheme
             None = 0
             AcrossFirst = 1
             DownFirst = 2
-
-            Manual = None
-
-            Auto = AcrossFirst
-            AutoDock = AcrossFirst
-            AutoFocusCycle = AcrossFirst
-            AutoOrderByLayout = AcrossFirst
-            AutoOrderTopLeftBottomRight = AcrossFirst
-            CleanAllThenDefault = AcrossFirst
-            ControlLastOrld = AcrossFirst
-            DataBound = AcrossFirst
-            DataEntryTab = AcrossFirst
-            DefaultTab = AcrossFirst
-            DefinedTabScheme_1 = AcrossFirst
-            Direction_Horizontal = AcrossFirst
-            Enter_Like_Tab = AcrossFirst
-            Grid = AcrossFirst
-            Layout = AcrossFirst
-            LeftRightTopBottom = AcrossFirst
-            LeftRightTopDown = AcrossFirst
-            LeftRightUpDown = AcrossFirst
-            LeftToRight = AcrossFirst
-            LeftToRightThenTopToBottom = AcrossFirst
-            LeftToRightTopToBottom = AcrossFirst
-            Schema1 = AcrossFirst
-            SchemeTab = AcrossFirst
-            TabLeftRightTopBottom = AcrossFirst
-            TabOrder1 = AcrossFirst
-            TabScheme1 = AcrossFirst
-            VisualOrder = AcrossFirst
-
-            ColRow = DownFirst
-            Column = DownFirst
-            ColumnsFirst = DownFirst
-            ColumnsLeftToRightTopToBottom = DownFirst
-            ColumnsLtoR = DownFirst
-            Columnwise = DownFirst
-            DownThenAcross = DownFirst
-            Vertical_Crescente = DownFirst
         End Enum
 
         Private ReadOnly _container As Control

@@ -147,7 +147,7 @@ Partial Public Class frmAcertoFinanceiroChequesRecebidos
         Dim tab As New TabOrderManager(Me)
         Try
 
-            tab.SetTabOrder(TabOrderManager.TabScheme.DefaultTab)
+            tab.SetTabOrder(TabOrderManager.TabScheme.AcrossFirst)
 
             Call Procedures.Dicas_BarraMenu(Me, bar_Menu)
             Call Procedures.Carrega_Configuracoes_Formulario(Me)

@@ -662,7 +662,7 @@ Public Class frmAcertoFinanceiroContaCaixa
         Try
 
             'Carrega Ordem de TAB das telas do Sistema
-            tabOrderManager.SetTabOrder(nMivorio.TabOrder.TabOrderManager.TabScheme.LeftToRight)
+            tabOrderManager.SetTabOrder(nMivorio.TabOrder.TabOrderManager.TabScheme.AcrossFirst)
             Call Dicas_BarraMenu(Me, bar_Menu)
 
             Call Carrega_Configuracoes_Formulario(Me)

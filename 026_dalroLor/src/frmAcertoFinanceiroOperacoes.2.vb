@@ -9,7 +9,7 @@ Partial Public Class frmAcertoFinanceiroOperacoes
 
         Try
 
-            objOrdem.SetTabOrder(TabOrderManager.TabScheme.ColumnsFirst) 'Desta forma ele irá ordenar primeiro pelas colunas.
+            objOrdem.SetTabOrder(TabOrderManager.TabScheme.DownFirst) 'Desta forma ele irá ordenar primeiro pelas colunas.
 
             ' Permissions must be loaded first, because FormClosing reads X_Alterar from
             ' _tbPermissoes.

@@ -29,7 +29,7 @@ Public Class frmGrupoMapaArmamentos
 	Private Sub frmGrupoMapaArmamentos_Load(sender As Object, e As EventArgs) Handles Me.Load
 		Dim objTabOrderManager As New nMivorio.TabOrder.TabOrderManager(Me)
 		Try
-			objTabOrderManager.SetTabOrder(nMivorio.TabOrder.TabOrderManager.TabScheme.CleanAllThenDefault)
+			objTabOrderManager.SetTabOrder(nMivorio.TabOrder.TabOrderManager.TabScheme.AcrossFirst)
 
 			Call Get_Permissao_Usuario(_tbPermissoes, Me)
 

@@ -15,7 +15,7 @@ Public Class frmPraticagemManutencaoApontamentoViagensConsultaOrdem
 
         Dim tabOrderManager As New nMivorio.TabOrder.TabOrderManager(Me)
         Try
-            tabOrderManager.SetTabOrder(nMivorio.TabOrder.TabOrderManager.TabScheme.LeftRightTopDown)
+            tabOrderManager.SetTabOrder(nMivorio.TabOrder.TabOrderManager.TabScheme.AcrossFirst)
         Catch ex As Exception
             Trata_Erros(ex.Message & vbCrLf & "Natureza Do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
         End Try

@@ -1398,7 +1398,7 @@ Partial Public Class frm_Busca_Pedidos_Pendentes
 
             'Caso tenha tido comissão faz o encontro de contas.
             If IsNumeric(tImportacao) Then
-                Dim tipo As Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento = Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento.Comissao
+                Dim tipo As Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento = Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento.Receber
                 Dim origem As Mivorio.Empresarial.Entities.Faturamento.OrigemPagamento = Mivorio.Empresarial.Entities.Faturamento.OrigemPagamento.Pedido
                 Dim servicoPagamento As New Mivorio.Empresarial.Negocios.Faturamento.PagamentoLancamentoServico(Mivorio.Empresarial.DBO.RepositorioBaseEmpresarial.ObterInstancia,
                                                                                             origem,

@@ -336,7 +336,7 @@ Partial Public Class frm_Clientes
             'TabScheme.Manual - A ordem das Guias é especificada pelo usuário.
             '------------------------------------------------------------------------------------------------------------------------------
             Dim Esquema_Tab As TabOrderManager.TabScheme
-            Esquema_Tab = nMivorio.TabOrder.TabOrderManager.TabScheme.AutoOrderByLayout 'Define a ordem de Criação do Objeto/Controle.
+            Esquema_Tab = nMivorio.TabOrder.TabOrderManager.TabScheme.None 'Define a ordem de Criação do Objeto/Controle.
             ' The tab order follows the order in which controls were created, not their position
             ' on screen.
             tabOrder.SetTabOrder(Esquema_Tab)

@@ -156,7 +156,7 @@ Partial Public Class frm_Comissao_Manutencao
 
         Try
             'Criação do tabOrder
-            Esquema = TabOrderManager.TabScheme.ColumnsFirst
+            Esquema = TabOrderManager.TabScheme.DownFirst
             Tab.SetTabOrder(Esquema)
 
 

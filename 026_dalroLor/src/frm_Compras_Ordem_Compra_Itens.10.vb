@@ -251,7 +251,7 @@ Partial Public Class frm_Compras_Ordem_Compra_Itens
 
             tabDesejada = Nothing
             ' Tab order runs left to right, then top to bottom.
-            tabDesejada = nMivorio.TabOrder.TabOrderManager.TabScheme.LeftrightupDown
+            tabDesejada = nMivorio.TabOrder.TabOrderManager.TabScheme.AcrossFirst
             tabOrder.SetTabOrder(tabDesejada)
 
             Call Procedures.ConfigurarExibicaoColunasGrid(Me.Name, dgv_Detalhamento, False)

@@ -183,7 +183,7 @@ Partial Public Class frm_Configuracao_Padrao_Sistema
         Try
             ' Tab order follows screen position, left to right and then top to bottom, rather than
             ' the order in which the controls were created.
-            Dim esquemaTab = TabOrderManager.TabScheme.LeftRightTopDown
+            Dim esquemaTab = TabOrderManager.TabScheme.AcrossFirst
             tabManager.SetTabOrder(esquemaTab)
 
             Dicas_BarraMenu(Me, bar_Menu)

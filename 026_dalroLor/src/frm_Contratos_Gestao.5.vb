@@ -367,7 +367,7 @@ Partial Public Class frm_Contratos_Gestao
             ' then ends the rest of the load.
             DirectCast(ehtFuncionario.Child, ucPesquisaFuncionario).lblDesc.Text = "Responsável"
 
-            _tab = TabOrderManager.TabScheme.Vertical_Crescente
+            _tab = TabOrderManager.TabScheme.DownFirst
             com.SetTabOrder(_tab)
 
             ' Permissions must load first, because FormClosing and KeyDown read TbPermissoes and

@@ -16,14 +16,14 @@ Partial Public Class frm_Contratos_Gestao_Gerar_Nota_Fiscal
 #Region "Funções"
 
     Private Sub RecalcularPagamentos(codigoLancamento As Integer)
-        Dim recalculoPagamentoServico = New PagamentoLancamentoServico(OrigemPagamento.Servico, TipoPagamento.Lancamento, codigoLancamento)
+        Dim recalculoPagamentoServico = New PagamentoLancamentoServico(OrigemPagamento.Servico, TipoPagamento.Receber, codigoLancamento)
         recalculoPagamentoServico.RecalcularPagamentos()
     End Sub
 
     Private Sub GerarPagamentoAutomaticamente(codigoLancamento As Integer)
         Try
             ' Kept in a field, unlike the recalculation, which uses a local instance.
-            _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.Servico, TipoPagamento.Lancamento, codigoLancamento)
+            _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.Servico, TipoPagamento.Receber, codigoLancamento)
             _lancamentoServico.GerarPagamentoAutomaticamente(False, Nothing)
 
         Catch ex As ValorMinimoPermitidoParcelaExcecao

@@ -138,7 +138,7 @@ Partial Public Class frm_Contratos_Gestao_Gerar_Nota_Fiscal
         Dim TabOrderManager As New TabOrderManager(Me)
         Try
             Call Type_Cast(Me)
-            Dim scheme As TabOrderManager.TabScheme = TabOrderManager.TabScheme.ColumnsLtoR
+            Dim scheme As TabOrderManager.TabScheme = TabOrderManager.TabScheme.DownFirst
             TabOrderManager.SetTabOrder(scheme)
 
             Linha_Atual = 999

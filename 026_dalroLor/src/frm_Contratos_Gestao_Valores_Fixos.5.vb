@@ -344,7 +344,7 @@ Partial Public Class frm_Contratos_Gestao_Valores_Fixos
         Dim scheme As nMivorio.TabOrder.TabOrderManager.TabScheme
 
         Try
-            scheme = nMivorio.TabOrder.TabOrderManager.TabScheme.ControlLastOrld
+            scheme = nMivorio.TabOrder.TabOrderManager.TabScheme.AcrossFirst
             oTabOrder.SetTabOrder(scheme)
 
             Get_Permissao_Usuario(TbPermissoes, Me)

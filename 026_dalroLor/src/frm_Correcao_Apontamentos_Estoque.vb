@@ -338,7 +338,7 @@ Public Class frm_Correcao_Apontamentos_Estoque
 
         Try
 
-            Dim objScheme As nMivorio.TabOrder.TabOrderManager.TabScheme = nMivorio.TabOrder.TabOrderManager.TabScheme.ColumnsFirst
+            Dim objScheme As nMivorio.TabOrder.TabOrderManager.TabScheme = nMivorio.TabOrder.TabOrderManager.TabScheme.DownFirst
             objFormTabIndexer.SetTabOrder(objScheme)
 
             Call Get_Permissao_Usuario(TbPermissoes, Me)

@@ -379,7 +379,7 @@ Partial Public Class frm_Custos_Orcados
 
         Try
 
-            Dim tabScheme As TabOrderManager.TabScheme = TabOrderManager.TabScheme.Columnwise
+            Dim tabScheme As TabOrderManager.TabScheme = TabOrderManager.TabScheme.DownFirst
 
             objTabOrderManager.SetTabOrder(tabScheme)
 

@@ -715,7 +715,7 @@ Public Class frm_Filial_Configuracoes_Markup_UF
             Dim sheme As nMivorio.TabOrder.TabOrderManager.TabScheme
 
             'Sheme 1: marcar esse sheme
-            sheme = nMivorio.TabOrder.TabOrderManager.TabScheme.ColRow
+            sheme = nMivorio.TabOrder.TabOrderManager.TabScheme.DownFirst
             tb.SetTabOrder(sheme)
 
             'Pegar Permissões do Usuário para esse Formulário

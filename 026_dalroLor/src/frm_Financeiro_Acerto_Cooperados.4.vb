@@ -344,7 +344,7 @@ Partial Public Class frm_Financeiro_Acerto_Cooperados
         ' The tab order runs down each column first, then across.
         Dim TabOrderManager As New nMivorio.TabOrder.TabOrderManager(Me)
         Try
-            Dim scheme = nMivorio.TabOrder.TabOrderManager.TabScheme.DownThenAcross
+            Dim scheme = nMivorio.TabOrder.TabOrderManager.TabScheme.DownFirst
 
             TabOrderManager.SetTabOrder(scheme)
 

@@ -754,7 +754,7 @@ Public Class frm_Financeiro_Recibos
         ' TbPermissoes. The recordset's connection must also be set before anything opens it.
         Dim SetTab As New TabOrderManager(Me)
         Try
-            Dim scheme As TabOrderManager.TabScheme = TabOrderManager.TabScheme.ColumnsLeftToRightTopToBottom
+            Dim scheme As TabOrderManager.TabScheme = TabOrderManager.TabScheme.DownFirst
             SetTab.SetTabOrder(scheme)
 
             Call Get_Permissao_Usuario(TbPermissoes, Me)

@@ -313,7 +313,7 @@ Partial Public Class frm_Financeiro_Titulos_APagar_Parcelas
         Dim tabScheme As nMivorio.TabOrder.TabOrderManager.TabScheme
 
         Try
-            tabScheme = nMivorio.TabOrder.TabOrderManager.TabScheme.LeftRightTopBottom
+            tabScheme = nMivorio.TabOrder.TabOrderManager.TabScheme.AcrossFirst
             tabManagerControl.SetTabOrder(tabScheme)
 
             Call Cria_TxtFoco(Me)

@@ -738,7 +738,7 @@ Partial Public Class frm_Importar_Lancamentos
                     '***********************************************************************************************
                     Dim pagamentoLancamentoServico = New Mivorio.Empresarial.Negocios.Faturamento.PagamentoLancamentoServico(
                               Mivorio.Empresarial.Entities.Faturamento.OrigemPagamento.Pedido,
-                              Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento.Pedido,
+                              Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento.Receber,
                               CInt(lbl_Codigo.Text)
                                                   )
 

@@ -17,7 +17,7 @@ Partial Public Class frm_Importar_NFCom
             Dim estruturaParcelaVazia As Boolean = (Busca_Count("TBL_COMPRAS_NOTAFISCAL_ENTRADA_PARCELAS", String.Format("CD_ENTRADA = {0}", codigoLancamento)) <= 0)
             ' The prompt appears only for a credit payment form with no stored installments and no
             ' day configuration. Answering No leaves the invoice without any financial records.
-            If formaPagamento.TipoPagamento = Mivorio.Empresarial.BD.Enumeradores.TipoPagamento.Aprazo AndAlso estruturaParcelaVazia Then
+            If formaPagamento.TipoPagamento = Mivorio.Empresarial.BD.Enumeradores.TipoPagamento.Prazo AndAlso estruturaParcelaVazia Then
                 If Busca_Count("TBL_FINANCEIRO_FORMAS_PAGAMENTO_DIAS", String.Format("CD_FORMA_PAGAMENTO = {0}", formaPagamento.Codigo)) <= 0 Then
                     If Microsoft.VisualBasic.MsgBox("Atenção! A Forma de Pagamento não tem configuração de parcelas. Confirma continuar?", (MsgBoxStyle.YesNo + (MsgBoxStyle.Exclamation + MsgBoxStyle.DefaultButton1)), My.Application.Info.Title) = MsgBoxResult.No Then
                         Exit Sub
@@ -33,7 +33,7 @@ Partial Public Class frm_Importar_NFCom
                 End If
             End If
 
-            If formaPagamento.TipoPagamento = Mivorio.Empresarial.BD.Enumeradores.TipoPagamento.Aprazo Then
+            If formaPagamento.TipoPagamento = Mivorio.Empresarial.BD.Enumeradores.TipoPagamento.Prazo Then
                 ' Checked again after generation because GerarParcelasCompra can return True with
                 ' nothing inserted (nothing left after withheld taxes, or no interval configured).
                 If (Busca_Count("TBL_COMPRAS_NOTAFISCAL_ENTRADA_PARCELAS", String.Format("CD_ENTRADA = {0}", codigoLancamento)) <= 0) Then
@@ -43,7 +43,7 @@ Partial Public Class frm_Importar_NFCom
             End If
 
             ' Cash purchases go to the current account; anything else becomes payables titles.
-            If formaPagamento.TipoPagamento = Mivorio.Empresarial.BD.Enumeradores.TipoPagamento.Avista Then
+            If formaPagamento.TipoPagamento = Mivorio.Empresarial.BD.Enumeradores.TipoPagamento.Vista Then
                 If GeraCaixa(codigoLancamento:=codigoLancamento, codigoFormaPagamento:=formaPagamento.Codigo) = False Then
                     Exit Sub
                 End If

@@ -41,7 +41,7 @@ Partial Public Class frm_Importar_NFCom
             If (formaPagto.TipoPagamento = Mivorio.Empresarial.BD.Enumeradores.TipoPagamento.Prazo AndAlso gerarParcelas) AndAlso Busca_Count("TBL_FINANCEIRO_FORMAS_PAGAMENTO_DIAS", $"CD_FORMA_PAGAMENTO = {CInt(txt_FrPagto.Text)}") <= 0 AndAlso MsgBox("Atenção! A Forma de Pagamento não tem configuração de parcelas. Confirma continuar?", vbExclamation + vbYesNo, My.Application.Info.Title) = vbNo Then Exit Sub
 
             If gerarParcelas Then
-                Dim servico = New PagamentoLancamentoServico(OrigemPagamento.NFEntrada, Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento.Prazo, codigoLancamento)
+                Dim servico = New PagamentoLancamentoServico(OrigemPagamento.NFEntrada, Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento.Receber, codigoLancamento)
                 servico.GerarPagamento()
                 servico.GerarParcelasAutomaticamente()
             End If

@@ -264,7 +264,7 @@ Partial Public Class frm_Importar_NFSe
                     Throw New Exception($"O título {codigoTituloReceber} da nota {codigoLancamento} existe, mas não possui parcelas.")
                 End If
 
-                AtualizarCodigoCaixa(codigoTituloReceber, TipoPagamento.AReceber, dadosImportacao)
+                AtualizarCodigoCaixa(codigoTituloReceber, TipoPagamento.Receber, dadosImportacao)
 
                 Return True
 
@@ -289,7 +289,7 @@ Partial Public Class frm_Importar_NFSe
                 Throw New Exception($"O título {codigoTituloGerado} foi criado para a nota {codigoLancamento}, mas suas parcelas não foram geradas.")
             End If
 
-            AtualizarCodigoCaixa(codigoTituloGerado, TipoPagamento.AReceber, dadosImportacao)
+            AtualizarCodigoCaixa(codigoTituloGerado, TipoPagamento.Receber, dadosImportacao)
 
             frm_Principal.st_Status.Text = "Pronto. Títulos Gerados com Sucesso."
 

@@ -34,7 +34,7 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
         _servico.GravarParcelas(parcelas)
 
         If parcelas.Count > 0 Then
-            If (pagamento.TipoPagamento = TipoPagamento.Avista) Then
+            If (pagamento.TipoPagamento = BD.Enumeradores.TipoPagamento.Vista) Then
 
                 frm_NotaFiscal_Entrada.Gera_Caixa(CInt(pagamento.CodigoLancamento), pagamento.CodigoFormaPagamento)
             Else

@@ -467,7 +467,7 @@ Partial Public Class frm_Materiais_Etiquetas
 
         Try
 
-            tabScheme.SetTabOrder(TabOrderManager.TabScheme.DataEntryTab)
+            tabScheme.SetTabOrder(TabOrderManager.TabScheme.AcrossFirst)
 
             Call Get_Permissao_Usuario(TbPermissoes, Me)
 

@@ -808,7 +808,7 @@ Public Class frm_Materiais_Unidade
         Dim nTabScheme As nMivorio.TabOrder.TabOrderManager.TabScheme
 
         Try
-            nTabScheme = nMivorio.TabOrder.TabOrderManager.TabScheme.AutoOrderTopLeftBottomRight
+            nTabScheme = nMivorio.TabOrder.TabOrderManager.TabScheme.AcrossFirst
 
             '   DEFINE A ORDEM DE TAB NO FORMULÁRIO
             TabOrder.SetTabOrder(nTabScheme)

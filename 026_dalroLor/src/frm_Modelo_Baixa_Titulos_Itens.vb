@@ -132,7 +132,7 @@ Public Class frm_Modelo_Baixa_Titulos_Itens
         Try
             ' Monta a Ordem de Tabulação das variáveis
             Dim TSA As nMivorio.TabOrder.TabOrderManager.TabScheme = Nothing
-            TSA = nMivorio.TabOrder.TabOrderManager.TabScheme.TabScheme1
+            TSA = nMivorio.TabOrder.TabOrderManager.TabScheme.AcrossFirst
             ListaTS.SetTabOrder(TSA)
             Get_Permissao_Usuario(TbPermissoes, Me)
             Dicas_BarraMenu(Me, Me.bar_Menu)

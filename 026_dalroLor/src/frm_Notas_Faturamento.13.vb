@@ -106,7 +106,7 @@ Partial Public Class frm_Notas_Faturamento
     End Sub
     Private Sub frm_Notas_Faturamento_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim TabOrderManager As New nMivorio.TabOrder.TabOrderManager(Me)
-        Dim TabScheme = nMivorio.TabOrder.TabOrderManager.TabScheme.Grid
+        Dim TabScheme = nMivorio.TabOrder.TabOrderManager.TabScheme.AcrossFirst
         Try
 
 #Region "Configuração do Formulário"

@@ -323,7 +323,7 @@ Partial Public Class frm_Notas_Faturamento
                 mivorioPermitirAlterarParcelamento = True
             End If
 
-            Dim vmDetalhamentoPagamentos = New PagamentosViewModel(OrigemPagamento.NotaFaturamento, Variaveis.Codigo_Empresa, Variaveis.Codigo_Filial, lbl_Cod.Text, Variaveis.Codigo_Usuario, Mivorio.Empresarial.DBO.RepositorioBaseEmpresarial.ObterInstancia, mivorioPermitirAlterarParcelamento)
+            Dim vmDetalhamentoPagamentos = New PagamentosViewModel(OrigemPagamento.Faturamento, Variaveis.Codigo_Empresa, Variaveis.Codigo_Filial, lbl_Cod.Text, Variaveis.Codigo_Usuario, Mivorio.Empresarial.DBO.RepositorioBaseEmpresarial.ObterInstancia, mivorioPermitirAlterarParcelamento)
             Mivorio.Empresarial.Design.IntegracaoWindowsForms.ChamarTela(frm_Principal.boot, vmDetalhamentoPagamentos, "Integração ecommerce")
 
             Variaveis.Codigo_Pesquisado = lbl_Cod.Text

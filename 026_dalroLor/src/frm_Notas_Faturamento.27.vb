@@ -249,7 +249,7 @@ Partial Public Class frm_Notas_Faturamento
 
                     Dim municipio As Integer = ObterCodigoMunicipio(cdRaisMunicipio)
 
-                    Dim Xml As New Mivorio.PequenasEmpresas.DocumentosEletronicos.NFSE(municipio, certificado, ambiente, ObterNotaConfiguracao(cdRaisMunicipio, TipoServicoNfseEnum.NotaFiscalServico, Ds_Software_NFSE), False)
+                    Dim Xml As New Mivorio.PequenasEmpresas.DocumentosEletronicos.NFSE(municipio, certificado, ambiente, ObterNotaConfiguracao(cdRaisMunicipio, TipoServicoNfseEnum.Transmissao, Ds_Software_NFSE), False)
 
                     Dim nota = ObterNotaTransmitir(lbl_Cod.Text, Ds_Software_NFSE, municipio)
 

@@ -421,7 +421,7 @@ Partial Public Class frm_Notas_Faturamento
                 Dim statusIntegracaoEDoc = Funcoes.retornarValorConsulta(Of Integer)($"SELECT CD_STATUS_NFSE FROM TBL_NOTAS_FATURAMENTO WHERE CD_LANCAMENTO = {CLng(Val(txt_Codigo.Text))}", 0, False)
                 ' The resend button is shown only for a denied NF-e or when the e-document
                 ' integration status is 4. Or evaluates both sides.
-                btnEnviarEDoc.Visible = (_statusNfe = EStatusNfe.Denegado) Or (statusIntegracaoEDoc = 4)
+                btnEnviarEDoc.Visible = (_statusNfe = EStatusNfe.Denegada) Or (statusIntegracaoEDoc = 4)
                 cmbIntegradoEdoc.Enabled = False
             End With
         Catch ex As Exception

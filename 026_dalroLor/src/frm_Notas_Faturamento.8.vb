@@ -47,7 +47,7 @@ Partial Public Class frm_Notas_Faturamento
             ' This runs before the payment service is created, so instalments are generated after
             ' the PIS/COFINS retention is recalculated.
             CalcularRetencaoPisCofins()
-            _lancamentoServico = New Mivorio.Empresarial.Negocios.Faturamento.PagamentoLancamentoServico(OrigemPagamento.NotaFaturamento, TipoPagamento.Receber, txt_Codigo.Text)
+            _lancamentoServico = New Mivorio.Empresarial.Negocios.Faturamento.PagamentoLancamentoServico(OrigemPagamento.Faturamento, TipoPagamento.Receber, txt_Codigo.Text)
 
             ' When this is False, GerarPagamento is called and faturando is ignored.
             If validarGeracaoAutomatica Then
@@ -61,7 +61,7 @@ Partial Public Class frm_Notas_Faturamento
             Dim notaFaturamento As NotaFiscal = _faturamentoServicoBusca.ObterNotaFiscal(txt_Codigo.Text)
 
             If notaFaturamento IsNot Nothing Then
-                _repositorioFaturamento.RemoverPagamentos(OrigemPagamento.NotaFaturamento, notaFaturamento.Codigo)
+                _repositorioFaturamento.RemoverPagamentos(OrigemPagamento.Faturamento, notaFaturamento.Codigo)
             End If
 
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)

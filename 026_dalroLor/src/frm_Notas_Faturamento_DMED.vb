@@ -691,7 +691,7 @@ Public Class frm_Notas_Faturamento_DMED
         Try
 
             'Carrega Schema que define a Ordem de Seleção dos Componentes do Form.
-            Scheme = TabOrderManager.TabScheme.DefinedTabScheme_1
+            Scheme = TabOrderManager.TabScheme.AcrossFirst
             tom.SetTabOrder(Scheme)
 
             ' Fills TbPermissoes. Novo(0), Controla_Botoes and FormClosing read X_INCLUIR,

@@ -16,7 +16,7 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
     ''' </summary>
     Private Function ValidarConfiguracaoEntradaFormaPagamento(codigoLancamento As String) As Boolean
 
-        Dim listaPagamentos = Me._repositorioFaturamento.BuscarPagamentos(OrigemPagamento.Lancamento, TipoPagamento.Entrada, codigoLancamento)
+        Dim listaPagamentos = Me._repositorioFaturamento.BuscarPagamentos(OrigemPagamento.Lancamento, TipoPagamento.Pagar, codigoLancamento)
 
         For Each ccr In listaPagamentos
 

@@ -278,7 +278,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
 
             _empresaRepositorio = New EmpresaRepositorio(RepositorioBaseEmpresarial.ObterInstancia)
 
-            Util.SetTabOrder(nMivorio.TabOrder.TabOrderManager.TabScheme.VisualOrder)
+            Util.SetTabOrder(nMivorio.TabOrder.TabOrderManager.TabScheme.AcrossFirst)
             pnl_ValorUnitarioSt.Visible = Falso
             txt_Vendedor.Enabled = X_Permite_Alterar_Vendedor
             btn_Vendedor.Enabled = X_Permite_Alterar_Vendedor

@@ -27,7 +27,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
     Inherits System.Windows.Forms.Form
 
     Private _statusLancamento As EStatusLancamento = EStatusLancamento.Pendente
-    Private _statusNfe As EStatusNfe = EStatusNfe.Rascunho
+    Private _statusNfe As EStatusNfe = EStatusNfe.NaoEnviada
 
 
     ''' <summary>

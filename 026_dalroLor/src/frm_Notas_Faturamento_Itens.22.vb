@@ -53,7 +53,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
             aCamposCalculoStInterno.valorUnitarioAnterior = txt_VlUnitario.Text.ToDecimal()
             aCamposCalculoStInterno.aliquotaIpi = txt_AliquotaIPI.Text.ToDecimal()
 
-            Dim aValorUnitarioSt As New ValorUnitarioSt(OrigemPagamento.NotaFaturamento, ed_Lancamento.Text)
+            Dim aValorUnitarioSt As New ValorUnitarioSt(OrigemPagamento.Faturamento, ed_Lancamento.Text)
             ' Two percentages are needed: the FCP on substitution and the FCP for the entity.
             Dim aPercentualFcp = _fcpServico.CalcularPercentualFcpSt(CInt(txt_Produto.Text), CInt(txt_CME.Text), CInt(ed_Cliente.Text))
             Dim aPercentualFcpEntidade = _fcpServico.CalcularPercentualFcp(CInt(txt_Produto.Text), CInt(txt_CME.Text), CInt(ed_Cliente.Text))

@@ -97,7 +97,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
     ''' </summary>
     Private Sub GerarPagamentoAutomaticamente()
         Try
-            _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.Nota, TipoPagamento.Entrada, CInt(ed_Lancamento.Text))
+            _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.Nota, TipoPagamento.Pagar, CInt(ed_Lancamento.Text))
             _lancamentoServico.GerarPagamentoAutomaticamente(False, Nothing)
         Catch ex As ValorMinimoPermitidoParcelaExcecao
             ' An installment below the allowed minimum removes all of the note's payments, so none

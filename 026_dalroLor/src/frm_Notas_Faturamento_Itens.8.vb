@@ -85,7 +85,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
             ' Or does not short-circuit, so ExisteReceituario always runs even when the status
             ' already blocks deletion. Deletion is only disabled here and is never re-enabled.
             If _statusLancamento = EStatusLancamento.Cancelado _
-               Or _statusNfe = EStatusNfe.AutorizadaSEFAZ _
+               Or _statusNfe = EStatusNfe.Autorizada _
                 Or ExisteReceituario() Then
                 btn_Excluir.Enabled = False
             End If

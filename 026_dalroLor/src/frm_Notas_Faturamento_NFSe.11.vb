@@ -240,7 +240,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
 
             ' The registered payments must match the note total. A total that cannot be read
             ' counts as zero.
-            If Not ValidarValorPagamentos(OrigemPagamento.NotaFaturamento, CInt(lbl_Cod.Text), ToDecimal(ed_VlTotalNF.Text, Decimal.Zero)) Then Exit Sub
+            If Not ValidarValorPagamentos(OrigemPagamento.Faturamento, CInt(lbl_Cod.Text), ToDecimal(ed_VlTotalNF.Text, Decimal.Zero)) Then Exit Sub
 
             If X_Faturar_Automaticamente = False Then
                 If MsgBox("Confirma FATURAR o Lançamento Cód.: " & lbl_Cod.Text & "?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.No Then Exit Sub
@@ -348,7 +348,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
 
 
             ' Built from txt_Codigo after the reload, so it refers to the saved document.
-            _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.NotaFaturamento, Enumeradores.TipoPagamento.AReceber, Convert.ToInt32(txt_Codigo.Text))
+            _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.Faturamento, Enumeradores.TipoPagamento.Receber, Convert.ToInt32(txt_Codigo.Text))
 
             Call GerarParcelasAutomaticamente(True)
 

@@ -271,7 +271,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
         Dim nota As Mivorio.Empresarial.BD.Tabelas.NotaFiscal
 
         Try
-            _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.NotaFiscal, Type.ContasAReceber, Convert.ToInt32(txt_Codigo.Text))
+            _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.NotaFiscal, Type.Receber, Convert.ToInt32(txt_Codigo.Text))
             _lancamentoServico.GerarPagamentoAutomaticamente(faturando)
             _lancamentoServico.GerarParcelasAutomaticamente()
 
@@ -313,7 +313,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
         Try
             ' A new service is created here, so this also replaces the instance GerarPagamento
             ' will use.
-            _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.NotaFiscal, Type.ContasAReceber, Convert.ToInt32(txt_Codigo.Text))
+            _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.NotaFiscal, Type.Receber, Convert.ToInt32(txt_Codigo.Text))
             _lancamentoServico.ExcluirPagamento()
 
         Catch ex As Exception

@@ -640,7 +640,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
 			End If
 
 			'copia os pagamentos da NF
-			Call New PagamentoLancamentoServico(OrigemPagamento.NotaFiscal, TipoPagamento.Contas_Receber, txt_Codigo.Text).CopiarPagamentos(OrigemPagamento.NotaFiscal, Codigo_Pesquisado, False)
+			Call New PagamentoLancamentoServico(OrigemPagamento.NotaFiscal, TipoPagamento.Receber, txt_Codigo.Text).CopiarPagamentos(OrigemPagamento.NotaFiscal, Codigo_Pesquisado, False)
 
 			' Service tax bases are generated for the new note only after the transaction has
 			' ended and the payments have been copied.

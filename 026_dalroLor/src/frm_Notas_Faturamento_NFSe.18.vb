@@ -318,7 +318,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
 
         If txt_Codigo.Text <> "" Then
             _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.LancamentoPrevendaCheck,
-                                                                TipoPagamento.MoedaCorrente, Convert.ToInt32(txt_Codigo.Text))
+                                                                TipoPagamento.Receber, Convert.ToInt32(txt_Codigo.Text))
             _lancamentoServico.ExcluirTodosPagamentos()
         End If
 

@@ -338,7 +338,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
     ''' The fatura payments are recalculated for the code shown in txt_Codigo.
     ''' </summary>
     Private Sub RecalcularPagamentos()
-        Dim pagamentoServico = New PagamentoLancamentoServico(OrigemPagamento.Fatura, TipoPagamento.Lancamento, txt_Codigo.Text)
+        Dim pagamentoServico = New PagamentoLancamentoServico(OrigemPagamento.Fatura, TipoPagamento.Receber, txt_Codigo.Text)
         pagamentoServico.RecalcularPagamentos()
     End Sub
 #End Region

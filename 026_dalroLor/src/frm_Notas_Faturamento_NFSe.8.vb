@@ -252,7 +252,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
             ' The payment lookup uses the code loaded into txt_Codigo above. The description
             ' combines the main payment method with every payment linked to this service note.
             Dim pagtoServico As New PagamentoLancamentoServico(OrigemPagamento.NotaServico,
-                                                               TipoPagamento.Faturamento,
+                                                               TipoPagamento.Receber,
                                                                CInt(txt_Codigo.Text))
             lbl_FrPagto.Text = TbNotaFaturamento("DS_FORMA_PAGAMENTO").Value & " " &
                    pagtoServico.ObterDescricoesTodosPagamentos()

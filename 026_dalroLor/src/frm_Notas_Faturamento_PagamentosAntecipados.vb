@@ -155,7 +155,7 @@ Public Class frm_Notas_Faturamento_PagamentosAntecipados
 
     Private Sub GerarPagamentoAutomaticamente()
         Try
-            _lancamentoServico = New PagamentoLancamentoServico(Mivorio.Empresarial.Entities.Faturamento.OrigemPagamento.Faturamento, Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento.PagamentosAntecipado, frm_Notas_Faturamento.txt_Codigo.Text)
+            _lancamentoServico = New PagamentoLancamentoServico(Mivorio.Empresarial.Entities.Faturamento.OrigemPagamento.Faturamento, Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento.Receber, frm_Notas_Faturamento.txt_Codigo.Text)
             _lancamentoServico.GerarPagamentoAutomaticamente()
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)

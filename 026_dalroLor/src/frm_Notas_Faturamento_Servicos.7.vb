@@ -47,7 +47,7 @@ Partial Public Class frm_Notas_Faturamento_Servicos
         Try
             ' The entry number is converted with CInt, so an empty or non-numeric ed_Lancamento
             ' ends up in the general handler.
-            _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.NotaFiscalProdutoEletronica, TipoPagamento.Itau_DiretoEletronico, CInt(ed_Lancamento.Text))
+            _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.NotaFiscalProdutoEletronica, TipoPagamento.Receber, CInt(ed_Lancamento.Text))
             _lancamentoServico.GerarPagamentoAutomaticamente(False, Nothing)
 
         Catch ex As ValorMinimoPermitidoParcelaExcecao

@@ -62,11 +62,11 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
             ' for cancelled notes when the setting allows it. The file name carries Sessao_ID so
             ' sessions sharing the folder keep separate images. The text box value is compared as
             ' a number, so non-numeric text throws into the Catch.
-            If Me._statusNfe = EStatusNfe.Autorizado OrElse txt_Tipo_NFe.Text <> 1 OrElse (Me._statusNfe = EStatusNfe.Cancelado AndAlso Variaveis.X_Permite_Impressao_Danfe_Cancelado = True) Then
+            If Me._statusNfe = EStatusNfe.Autorizada OrElse txt_Tipo_NFe.Text <> 1 OrElse (Me._statusNfe = EStatusNfe.Cancelada AndAlso Variaveis.X_Permite_Impressao_Danfe_Cancelado = True) Then
                 Call classeNFe.Gera_Codigo_BarraNFE(ed_NFE.Text, My.Application.Info.DirectoryPath & "\NFe\Imagens\Barras_" & Variaveis.Sessao_ID & ".jpeg")
             End If
 
-            If (Me._statusLancamento = EStatusLancamento.Importado And Me._statusNfe = EStatusNfe.Autorizado) Then
+            If (Me._statusLancamento = EStatusLancamento.Importado And Me._statusNfe = EStatusNfe.Autorizada) Then
                 Variaveis.frm_Chamou = Me.Name & "_Danfe"
 
                 '*** 05/07/22 - Gravação do XML via CLOUD
@@ -141,7 +141,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
             End If
             ' Printing and export stay blocked unless the note is authorized, and this applies on
             ' the direct-print path too.
-            opcoesRelatorio._X_Bloqueia_Impressao_Exportacao = (Me._statusNfe <> EStatusNfe.Autorizado)
+            opcoesRelatorio._X_Bloqueia_Impressao_Exportacao = (Me._statusNfe <> EStatusNfe.Autorizada)
 
             If Not X_Simplificado Then
                 ' 0 selects portrait and any other value selects landscape.

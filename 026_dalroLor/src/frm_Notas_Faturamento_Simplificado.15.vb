@@ -380,7 +380,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
         Try
             ' Convert.ToInt32 throws on empty or non-numeric text; the handler below reports it
             ' and the payment is left as is.
-            _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.Faturamento, TipoPagamento.NotaFaturamento, Convert.ToInt32(txt_Codigo.Text))
+            _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.Faturamento, TipoPagamento.Receber, Convert.ToInt32(txt_Codigo.Text))
             _lancamentoServico.ExcluirPagamento()
 
         Catch Ex As Exception

@@ -413,7 +413,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
             RsPrd.Close() : RsPrd = Nothing
             ' Payments are read using txt_Codigo.Text, not lbl_Cod.Text, and are written to the
             ' new invoice. This call comes after the totals procedure.
-            Dim pagamentoLancamentoServico As New PagamentoLancamentoServico(OrigemPagamento.NotaFiscal, TipoPagamento.DadosPagamento, txt_Codigo.Text)
+            Dim pagamentoLancamentoServico As New PagamentoLancamentoServico(OrigemPagamento.NotaFiscal, TipoPagamento.Receber, txt_Codigo.Text)
 
             ' CType throws if Codigo_Pesquisado cannot be converted to Integer. By this point
             ' every table above has already been copied.

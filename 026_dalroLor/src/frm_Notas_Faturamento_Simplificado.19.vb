@@ -26,7 +26,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
         Try
             Dim oScheme As nMivorio.TabOrder.TabOrderManager.TabScheme
 
-            oScheme = nMivorio.TabOrder.TabOrderManager.TabScheme.Direction_Horizontal
+            oScheme = nMivorio.TabOrder.TabOrderManager.TabScheme.AcrossFirst
             oSchemeManager.SetTabOrder(oScheme)
 
             Get_Permissao_Usuario(TbPermissoes, Me)

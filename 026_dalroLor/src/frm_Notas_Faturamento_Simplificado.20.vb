@@ -487,7 +487,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
 
         ' txt_Codigo must hold an integer here; other text throws, and the exception is caught in
         ' ValidarFormaPagamento.
-        _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.Lancamento, Enumeradores.TipoPagamento.FormaPagamento, Convert.ToInt32(txt_Codigo.Text))
+        _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.Lancamento, Enumeradores.TipoPagamento.Receber, Convert.ToInt32(txt_Codigo.Text))
         _lancamentoServico.ExcluirTodosPagamentos()
     End Sub
 

@@ -166,7 +166,7 @@ Continua_Baixar_Titulos_Receber_Parte_III:
                 Dim consultarAposTransmitir = False
                 Dim codigoMunicipio = ObterCodigoMunicipio(cdRaisMunicipio)
 
-                Dim nfse As New Mivorio.PequenasEmpresas.DocumentosEletronicos.NFSE(codigoMunicipio, certificado, ambiente, ObterNotaConfiguracao(cdRaisMunicipio, TipoServicoNfseEnum.Servico, Ds_Software_NFSE), False)
+                Dim nfse As New Mivorio.PequenasEmpresas.DocumentosEletronicos.NFSE(codigoMunicipio, certificado, ambiente, ObterNotaConfiguracao(cdRaisMunicipio, TipoServicoNfseEnum.Transmissao, Ds_Software_NFSE), False)
                 Dim notaTransmitir = ObterNotaTransmitir(lbl_Cod.Text, Ds_Software_NFSE, codigoMunicipio)
 
                 If notaTransmitir Is Nothing Then

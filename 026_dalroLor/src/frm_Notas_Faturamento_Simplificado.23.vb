@@ -128,7 +128,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
             Documento_NFE()
 
 
-            If _statusNfe = EStatusNfe.Aprovado AndAlso dadosIntegracao?.integrarAutomaticamente = True Then
+            If _statusNfe = EStatusNfe.Autorizada AndAlso dadosIntegracao?.integrarAutomaticamente = True Then
                 EnviarEDoc()
             End If
 

@@ -105,7 +105,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
 
 
                     ed_NrProtocoloNFE.Text = ""
-                    AtualizarStatusNfe(Enums.Faturamento.EStatusNfe.NaoTransmitida, String.Empty)
+                    AtualizarStatusNfe(Enums.Faturamento.EStatusNfe.NaoEnviada, String.Empty)
 
                     Me.txt_DtEmissao.Text = Busca_DataHora_Servidor(1)
                     X_Digitacao_Retroativa = False

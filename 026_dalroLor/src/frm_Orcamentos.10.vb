@@ -160,7 +160,7 @@ Partial Public Class frm_Orcamentos
 
             If Not Transacao_Finalizar(Me) Then Exit Sub
 
-            Dim pagamentoLancamento As New Mivorio.Empresarial.Negocios.Faturamento.PagamentoLancamentoServico(Mivorio.Empresarial.Entities.Faturamento.OrigemPagamento.Orcamento, Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento.Venda, txt_Codigo.Text)
+            Dim pagamentoLancamento As New Mivorio.Empresarial.Negocios.Faturamento.PagamentoLancamentoServico(Mivorio.Empresarial.Entities.Faturamento.OrigemPagamento.Orcamento, Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento.Receber, txt_Codigo.Text)
             pagamentoLancamento.CopiarPagamentos(Mivorio.Empresarial.Entities.Faturamento.OrigemPagamento.Orcamento, Codigo_Pesquisado, False)
             Dim lancamentoImpostoServico As New Mivorio.Empresarial.Servico.RegrasImpostoServico.LancamentoImpostoServico(2)
             lancamentoImpostoServico.GerarBaseCalculoImpostosServicos(Codigo_Pesquisado)

@@ -17,7 +17,7 @@ Partial Public Class frm_Orcamentos
     ''' copy too.
     ''' </summary>
     Private Sub CopiarPagamentosPedidoGerado(codigoNota As Integer)
-        Dim servico = New PagamentoLancamentoServico(OrigemPagamento.ParcelaOrcamento, Enumeradores.TipoPagamento.Orcamento, CInt(txt_Codigo.Text))
+        Dim servico = New PagamentoLancamentoServico(OrigemPagamento.ParcelaOrcamento, Enumeradores.TipoPagamento.Receber, CInt(txt_Codigo.Text))
         If Codigo_Pesquisado > 0 AndAlso codigoNota <> Codigo_Pesquisado Then
             servico.CopiarPagamentos(OrigemPagamento.Vencimento, codigoNota, False)
             servico.CopiarPagamentos(OrigemPagamento.Vencimento, CInt(Codigo_Pesquisado), False)

@@ -70,7 +70,7 @@ Partial Public Class frm_Orcamentos
         Try
 
             '*** Realiza a troca do TAB pelo ENTER, mas não AFETA campos MEMO
-            _scheme = nMivorio.TabOrder.TabOrderManager.TabScheme.Enter_Like_Tab
+            _scheme = nMivorio.TabOrder.TabOrderManager.TabScheme.AcrossFirst
             _tabOrder.SetTabOrder(_scheme)
 
             Call Get_Permissao_Usuario(TbPermissoes, Me)

@@ -519,7 +519,7 @@ Partial Public Class frm_Orcamentos
 
     Private Sub ExcluirPagamentos()
         If txt_Codigo.Text <> "" Then
-            _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.Orcamento, TipoPagamento.Vendas, Convert.ToInt32(txt_Codigo.Text))
+            _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.Orcamento, TipoPagamento.Receber, Convert.ToInt32(txt_Codigo.Text))
             _lancamentoServico.ExcluirTodosPagamentos()
         End If
     End Sub

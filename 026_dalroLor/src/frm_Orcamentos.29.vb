@@ -177,7 +177,7 @@ Partial Public Class frm_Orcamentos
 
             _lancamentoServico = New PagamentoLancamentoServico(
                 Mivorio.Empresarial.Entities.Faturamento.OrigemPagamento.Orcamento,
-                Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento.Orcamento,
+                Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento.Receber,
                 CInt(txt_Codigo.Text))
             _lancamentoServico.GerarPagamentoAutomaticamente()
             _lancamentoServico.GerarParcelasAutomaticamente()

@@ -16,7 +16,7 @@ Partial Public Class frm_Orcamentos
     Private Sub RecalcularPagamentos()
 
         Dim pagamento = New PagamentoLancamentoServico(Entities.Faturamento.OrigemPagamento.Orcamento,
-                                                       Entities.Faturamento.Enumeradores.TipoPagamento.Padrao, CInt(txt_Codigo.Text))
+                                                       Entities.Faturamento.Enumeradores.TipoPagamento.Receber, CInt(txt_Codigo.Text))
 
         pagamento.RecalcularPagamentos()
 

@@ -224,7 +224,7 @@ Partial Public Class frm_Orcamentos
 
                 ' The payment service is keyed on txt_Codigo.Text, so it must run after the quote
                 ' code is loaded. Trim drops the joining space when either description is empty.
-                Dim formasPagamentoServico As New Mivorio.Empresarial.Negocios.Faturamento.PagamentoLancamentoServico(OrigemPagamento.Orcamento, Enumeradores.TipoPagamento.Orcamento, txt_Codigo.Text)
+                Dim formasPagamentoServico As New Mivorio.Empresarial.Negocios.Faturamento.PagamentoLancamentoServico(OrigemPagamento.Orcamento, Enumeradores.TipoPagamento.Receber, txt_Codigo.Text)
                 lbl_FrPagto.Text = Trim(.Fields("DS_FORMA_PAGAMENTO").Value & " " & formasPagamentoServico.ObterDescricoesTodosPagamentos)
 
                 If Not IsDBNull(TbOrcamentos.Fields("DS_FILIAL").Value) Then lbl_Filial.Text = TbOrcamentos.Fields("DS_FILIAL").Value

@@ -593,7 +593,7 @@ Partial Public Class frm_Orcamentos_Balcao
                 frm_Principal.st_Status.Text = "Aguarde... Calculando FCP."
                 Application.DoEvents()
 
-                _fcpServico.CalcularImpostosFcpFcpSt(CInt(txt_Codigo.Text), CInt(ed_Item.Text), txt_Produto.Text, ToInteger(Cod_CME, 0), txt_Cliente.Text, OrigemLancamento.FaturamentoOrcamento, False)
+                _fcpServico.CalcularImpostosFcpFcpSt(CInt(txt_Codigo.Text), CInt(ed_Item.Text), txt_Produto.Text, ToInteger(Cod_CME, 0), txt_Cliente.Text, OrigemLancamento.Orcamento, False)
 
                 _orcamentoServico.ValidarDescontoQuantidadeSubGrupo(lbl_Cod.Text, CInt(txt_Produto.Text))
 

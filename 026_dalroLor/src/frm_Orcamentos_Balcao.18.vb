@@ -169,7 +169,7 @@ Partial Public Class frm_Orcamentos_Balcao
             Exit Sub
         End If
 
-        _lancamentoServico = New Mivorio.Empresarial.Negocios.Faturamento.PagamentoLancamentoServico(Mivorio.Empresarial.Entities.Faturamento.OrigemPagamento.Orcamento, Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento.Orcamento, Convert.ToInt32(txt_Codigo.Text))
+        _lancamentoServico = New Mivorio.Empresarial.Negocios.Faturamento.PagamentoLancamentoServico(Mivorio.Empresarial.Entities.Faturamento.OrigemPagamento.Orcamento, Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento.Receber, Convert.ToInt32(txt_Codigo.Text))
         _lancamentoServico.ExcluirTodosPagamentos()
 
     End Sub

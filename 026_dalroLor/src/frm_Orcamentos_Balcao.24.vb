@@ -8,7 +8,7 @@ Partial Public Class frm_Orcamentos_Balcao
     Inherits System.Windows.Forms.Form
 
     Private Sub CopiarPagamentosPedidoGerado(ByVal codigoNota As Integer)
-        Dim pagamentoNovoServico = New Negocios.Faturamento.PagamentoLancamentoServico(Entities.Faturamento.OrigemPagamento.Orcamento, Entities.Faturamento.Enumeradores.TipoPagamento.Pedido, CInt(txt_Codigo.Text))
+        Dim pagamentoNovoServico = New Negocios.Faturamento.PagamentoLancamentoServico(Entities.Faturamento.OrigemPagamento.Orcamento, Entities.Faturamento.Enumeradores.TipoPagamento.Receber, CInt(txt_Codigo.Text))
         If Codigo_Pesquisado > 0 AndAlso codigoNota <> Codigo_Pesquisado Then
             pagamentoNovoServico.CopiarPagamentos(Entities.Faturamento.OrigemPagamento.Pedido, codigoNota, False)
             pagamentoNovoServico.CopiarPagamentos(Entities.Faturamento.OrigemPagamento.Pedido, CInt(Codigo_Pesquisado), False)

@@ -354,7 +354,7 @@ Partial Public Class frm_Orcamentos_Balcao
     Private Sub CopiarPagamentosNotaVendaGerada(codigoNota As Integer)
         ' A new service is built for each call from the quote code in txt_Codigo, replacing any
         ' earlier one held in the field.
-        Me._lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.Orcamento, TipoPagamento.Lancamento, CInt(txt_Codigo.Text))
+        Me._lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.Orcamento, TipoPagamento.Receber, CInt(txt_Codigo.Text))
 
         ' When a different note was searched, the payments go to both the new note and the
         ' searched one, with the last argument differing. Otherwise they go only to the new note.

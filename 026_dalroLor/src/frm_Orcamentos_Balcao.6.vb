@@ -42,7 +42,7 @@ Partial Public Class frm_Orcamentos_Balcao
     ''' </summary>
     Private Sub GerarPagamentoAutomaticamente()
         Try
-            _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.Orcamento, Enumeradores.TipoPagamento.Orcamento, txt_Codigo.Text)
+            _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.Orcamento, Enumeradores.TipoPagamento.Receber, txt_Codigo.Text)
 
             If _lancamentoServico.RetornarTodosPagamentos().Count >= 0 Then RecalcularPagamentos()
 
@@ -63,7 +63,7 @@ Partial Public Class frm_Orcamentos_Balcao
         End Try
     End Sub
     Private Sub RecalcularPagamentos()
-        Dim lancamento As Mivorio.Empresarial.Negocios.Faturamento.PagamentoLancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.Orcamento, Enumeradores.TipoPagamento.Orcamento, txt_Codigo.Text)
+        Dim lancamento As Mivorio.Empresarial.Negocios.Faturamento.PagamentoLancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.Orcamento, Enumeradores.TipoPagamento.Receber, txt_Codigo.Text)
 
         lancamento.RecalcularPagamentos()
     End Sub

@@ -291,7 +291,7 @@ Partial Public Class frm_Orcamentos_Balcao
 
                     ' Collects the payments recorded against this quote so their descriptions can
                     ' be appended to the payment method.
-                    Dim _pagamentoLancamentoServico As New Negocios.Faturamento.PagamentoLancamentoServico(Entities.Faturamento.OrigemPagamento.Mov_Faturamento_Parcela_Orcamento, Entities.Faturamento.Enumeradores.TipoPagamento.Recebimento, CInt(txt_Codigo.Text))
+                    Dim _pagamentoLancamentoServico As New Negocios.Faturamento.PagamentoLancamentoServico(Entities.Faturamento.OrigemPagamento.Mov_Faturamento_Parcela_Orcamento, Entities.Faturamento.Enumeradores.TipoPagamento.Receber, CInt(txt_Codigo.Text))
 
                     ' Trim drops the joining space when either the method description or the
                     ' payment list is empty.

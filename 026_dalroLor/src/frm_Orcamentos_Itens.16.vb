@@ -138,7 +138,7 @@ Partial Public Class frm_Orcamentos_Itens
 
     Private Sub GerarParcelasAutomaticamente()
         Try
-            _lancamentoServico = New Negocios.Faturamento.PagamentoLancamentoServico(Entities.Faturamento.OrigemPagamento.OrcamentoVenda, Entities.Faturamento.Enumeradores.TipoPagamento.Orcamento, Convert.ToInt32(Me.ed_Orcamento.Text))
+            _lancamentoServico = New Negocios.Faturamento.PagamentoLancamentoServico(Entities.Faturamento.OrigemPagamento.OrcamentoVenda, Entities.Faturamento.Enumeradores.TipoPagamento.Receber, Convert.ToInt32(Me.ed_Orcamento.Text))
             ' Errors are reported but not rethrown, so the caller continues without instalments.
             _lancamentoServico.GerarParcelasAutomaticamente()
         Catch ex As Exception

@@ -40,7 +40,7 @@ Partial Public Class frm_Orcamentos_Itens
             ' A new service is built on every call and bound to the quote number in ed_Orcamento.
             ' A non-numeric number makes CInt throw, and the general handler catches it.
             _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.Orcamento,
-                                                                TipoPagamento.Orcamento,
+                                                                TipoPagamento.Receber,
                                                                 CInt(ed_Orcamento.Text))
 
             _lancamentoServico.GerarPagamentoAutomaticamente(False, Nothing)
@@ -78,7 +78,7 @@ Partial Public Class frm_Orcamentos_Itens
         ' There is no handler here, so a non-numeric quote number or a service failure reaches the
         ' caller.
         Dim servico = New PagamentoLancamentoServico(OrigemPagamento.Orcamento,
-                                                                TipoPagamento.Orcamento,
+                                                                TipoPagamento.Receber,
                                                                 CInt(ed_Orcamento.Text))
 
         servico.RecalcularPagamentos()

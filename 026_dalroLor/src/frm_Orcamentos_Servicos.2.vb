@@ -292,7 +292,7 @@ Partial Public Class frm_Orcamentos_Servicos
     ''' </summary>
     Private Sub GerarPagamentoAutomaticamente()
         Try
-            _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.Orcamento, TipoPagamento.Orcamento, ed_Orcamento.Text)
+            _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.Orcamento, TipoPagamento.Receber, ed_Orcamento.Text)
             _lancamentoServico.GerarPagamentoAutomaticamente(False, Nothing)
             _lancamentoServico.GerarParcelasAutomaticamente()
         Catch ex As ValorMinimoPermitidoParcelaExcecao
@@ -311,7 +311,7 @@ Partial Public Class frm_Orcamentos_Servicos
     ''' generation, the hashes and the D4 update.
     ''' </summary>
     Private Sub RecalcularPagamentos()
-        Dim lancamentoServico As New PagamentoLancamentoServico(OrigemPagamento.Orcamento, TipoPagamento.Orcamento, ed_Orcamento.Text)
+        Dim lancamentoServico As New PagamentoLancamentoServico(OrigemPagamento.Orcamento, TipoPagamento.Receber, ed_Orcamento.Text)
         lancamentoServico.RecalcularPagamentos()
     End Sub
 

@@ -268,7 +268,7 @@ Partial Public Class frm_Orcamentos_Servicos
             ' reported and no installments are generated.
             _lancamentoServico = New PagamentoLancamentoServico(
                 OrigemPagamento.OrcamentoServico,
-                Enumeradores.TipoPagamento.Servicos,
+                Enumeradores.TipoPagamento.Receber,
                 Convert.ToInt32(ed_Orcamento.Text))
 
             _lancamentoServico.GerarParcelasAutomaticamente()

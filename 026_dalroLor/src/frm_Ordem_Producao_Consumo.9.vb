@@ -461,7 +461,7 @@ Partial Public Class frm_Ordem_Producao_Consumo
             Integer.TryParse(txt_Produto.Text, identificadorProduto)
 
             ' Calcula quais lotes não podem ser selecionados
-            If _loteServico.UsaControleLote(identificadorProduto) AndAlso _loteServico.ObterTipoBuscaLoteAutomatica() <> Mivorio.Empresarial.BD.Enumeradores.TipoBuscaAutomaticaLote.NaoUtilizaBusca Then
+            If _loteServico.UsaControleLote(identificadorProduto) AndAlso _loteServico.ObterTipoBuscaLoteAutomatica() <> Mivorio.Empresarial.BD.Enumeradores.TipoBuscaAutomaticaLote.Nenhum Then
                 ' The unavailable-lot list is cleared before it is recalculated for the entry.
                 loteIndisponivel = ""
                 Call VerificarDisponibilidadeLote(ed_Entrada.Text)

@@ -84,7 +84,7 @@ Partial Public Class frm_Ordem_Producao_Terceiros
         Dim TabOrder As TabOrderManager.TabScheme
 
         Try
-            TabOrder = TabOrderManager.TabScheme.TabOrder1
+            TabOrder = TabOrderManager.TabScheme.AcrossFirst
             Tab_Fec.SetTabOrder(TabOrder)
 
             ' Permissions are loaded before anything else; FormClosing and the detail buttons read

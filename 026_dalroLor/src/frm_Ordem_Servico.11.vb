@@ -471,7 +471,7 @@ Partial Public Class frm_Ordem_Servico
 
             End If
 
-            Dim pagamentoServico = New Mivorio.Empresarial.Negocios.Faturamento.PagamentoLancamentoServico(OrigemPagamento.OrdemServico, TipoPagamento.Padrao, txt_Codigo.Text)
+            Dim pagamentoServico = New Mivorio.Empresarial.Negocios.Faturamento.PagamentoLancamentoServico(OrigemPagamento.OrdemServico, TipoPagamento.Receber, txt_Codigo.Text)
             If Codigo_Pesquisado > 0 Then
                 pagamentoServico.CopiarPagamentos(OrigemPagamento.Pedidos, Cod_Pedido_Gerado, False)
                 pagamentoServico.CopiarPagamentos(OrigemPagamento.Pedidos, Codigo_Pesquisado, False)

@@ -539,7 +539,7 @@ Partial Public Class frm_Ordem_Servico
 
             Call Loading_Fim()
 
-            Call New PagamentoLancamentoServico(CType(OrigemPagamento.OrdemServico, OrigemPagamento), CType(Enumeradores.TipoPagamento.ContasAReceber, Enumeradores.TipoPagamento), CInt(txt_Codigo.Text)).
+            Call New PagamentoLancamentoServico(CType(OrigemPagamento.OrdemServico, OrigemPagamento), CType(Enumeradores.TipoPagamento.Receber, Enumeradores.TipoPagamento), CInt(txt_Codigo.Text)).
                  CopiarPagamentos(CType(OrigemPagamento.Orcamentos, OrigemPagamento), CInt(Cd_OrcamentoGerado), False)
 
             Call Verifica_Regra_Impostos(Me, Cd_OrcamentoGerado, CLng(5))

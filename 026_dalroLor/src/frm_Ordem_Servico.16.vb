@@ -650,7 +650,7 @@ Partial Public Class frm_Ordem_Servico
             ' The payment copy runs after the commit above, so it is not part of the transaction
             ' that holds the order rows.
             Dim servicoPagamento As PagamentoLancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.OrdemServico,
-                                                                                                Enumeradores.TipoPagamento.SaidaCaixaBanco,
+                                                                                                Enumeradores.TipoPagamento.Pagar,
                                                                                                 CInt(txt_Codigo.Text))
 
             servicoPagamento.CopiarPagamentos(OrigemPagamento.OrdemServico, Codigo_Pesquisado, False)

@@ -35,7 +35,7 @@ Partial Public Class frm_Ordem_Servico
 
     Private Sub ExcluirPagamentos()
         If txt_Codigo.Text <> "" Then
-            _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.LancamentoOrdemServico, TipoPagamento.Normal, Convert.ToInt32(txt_Codigo.Text))
+            _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.LancamentoOrdemServico, TipoPagamento.Receber, Convert.ToInt32(txt_Codigo.Text))
             _lancamentoServico.ExcluirTodosPagamentos()
         End If
     End Sub

@@ -21,7 +21,7 @@ Partial Public Class frm_Ordem_Servico
     Private Sub GerarPagamentoAutomaticamente()
         Try
             'Primeiro , instanciar o objeto PagamentosServico                    
-            _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.OrdemServico, Enumeradores.TipoPagamento.Receita, txt_Codigo.Text)
+            _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.OrdemServico, Enumeradores.TipoPagamento.Receber, txt_Codigo.Text)
 
             ' Payments must exist before the installments are generated from them.
             _lancamentoServico.GerarPagamentoAutomaticamente(False, Nothing)
@@ -40,7 +40,7 @@ Partial Public Class frm_Ordem_Servico
     End Sub
     Private Sub RecalcularPagamentos()
         ' There is no error handling here, so failures reach the caller.
-        Call New PagamentoLancamentoServico(OrigemPagamento.OrdemServico, Enumeradores.TipoPagamento.Receita, txt_Codigo.Text).RecalcularPagamentos()
+        Call New PagamentoLancamentoServico(OrigemPagamento.OrdemServico, Enumeradores.TipoPagamento.Receber, txt_Codigo.Text).RecalcularPagamentos()
     End Sub
 
 #End Region

@@ -139,7 +139,7 @@ Partial Public Class frm_Ordem_Servico
                 Application.DoEvents()
 
                 Dim pagamentoLancamento As New PagamentoLancamentoServico(OrigemPagamento.OrdemServico,
-                                                                          TipoPagamento.AVista,
+                                                                          TipoPagamento.Receber,
                                                                           txt_Codigo.Text)
                 lbl_FrPagto.Text = .Fields("DS_FORMA_PAGAMENTO").Value & " " & pagamentoLancamento.ObterDescricoesTodosPagamentos
 

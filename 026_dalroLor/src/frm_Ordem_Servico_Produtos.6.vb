@@ -21,7 +21,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
         Try
             ' Gera pagamentos automaticamente para Notas de Servico
             _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.OrdemServico,
-                                                                Enumeradores.TipoPagamento.AVista,
+                                                                Enumeradores.TipoPagamento.Receber,
                                                                 ed_Ordem.Text)
             ' An immediate payment is generated for the order typed in ed_Ordem.
             _lancamentoServico.GerarPagamentoAutomaticamente()
@@ -55,7 +55,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
     Private Sub RecalcularPagamentos()
         ' Recalcula os pagamentos (decrementa ou apaga pagamentos já gerados)
         Dim _ordemServico As New PagamentoLancamentoServico(OrigemPagamento.OrdemServico,
-                                                            Enumeradores.TipoPagamento.AVista,
+                                                            Enumeradores.TipoPagamento.Receber,
                                                             ed_Ordem.Text)
         ' This is a new instance that is not kept in _lancamentoServico. There is no Try here, so
         ' errors reach the caller.

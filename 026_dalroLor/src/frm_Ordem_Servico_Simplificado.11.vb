@@ -628,7 +628,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
                 Msg = Msg & vbNewLine & "Código de Lançamento Número: " & Cod_Pedido
             End If
 
-            Dim pagamentos As New Mivorio.Empresarial.Negocios.Faturamento.PagamentoLancamentoServico(Mivorio.Empresarial.Entities.Faturamento.OrigemPagamento.OrdemServico, Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento.Saida, txt_Codigo.Text)
+            Dim pagamentos As New Mivorio.Empresarial.Negocios.Faturamento.PagamentoLancamentoServico(Mivorio.Empresarial.Entities.Faturamento.OrigemPagamento.OrdemServico, Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento.Pagar, txt_Codigo.Text)
             pagamentos.CopiarPagamentos(Mivorio.Empresarial.Entities.Faturamento.OrigemPagamento.Pedido, Cod_Pedido, False)
 
             frm_Principal.st_Status.Text = "Aguarde... Atualizando Rateios."

@@ -9,7 +9,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
         Try
 
             ' Each run replaces the instance kept in the field.
-            _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.LancamentoServico, Enumeradores.TipoPagamento.APagar, txt_Codigo.Text)
+            _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.LancamentoServico, Enumeradores.TipoPagamento.Pagar, txt_Codigo.Text)
 
             _lancamentoServico.GerarPagamentoAutomaticamente(False)
 

@@ -126,7 +126,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
                 Call System.Windows.Forms.Application.DoEvents()
                 ' This depends on txt_Codigo having been filled from CD_ORDEM above. CInt throws
                 ' on empty or non-numeric text.
-                Dim obj_FormasPagamento As PagamentoLancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.OrdemServico, TipoPagamento.OrdemServico, CInt(txt_Codigo.Text))
+                Dim obj_FormasPagamento As PagamentoLancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.OrdemServico, TipoPagamento.Receber, CInt(txt_Codigo.Text))
                 lbl_FrPagto.Text = .Fields("DS_FORMA_PAGAMENTO").Value & " " & obj_FormasPagamento.ObterDescricoesTodosPagamentos
                 '-------> Mostrando o Usuario
                 If Not IsDBNull(.Fields("DS_LOGIN").Value) Then lbl_Usuario.Text = .Fields("DS_LOGIN").Value

@@ -289,7 +289,7 @@ Partial Public Class frm_Outras_Notas
             End If
 
             _lancamentoServico = New Mivorio.Empresarial.Negocios.Faturamento.PagamentoLancamentoServico(Mivorio.Empresarial.Entities.Faturamento.OrigemPagamento.NotaFiscal,
-                                                                                  Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento.NotaFiscalOutrasSaidas,
+                                                                                  Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento.Receber,
                                                                                   Convert.ToInt32(txt_Codigo.Text))
 
             GerarPagamento()

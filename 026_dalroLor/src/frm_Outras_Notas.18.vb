@@ -173,7 +173,7 @@ Partial Public Class frm_Outras_Notas
 
             End If
 
-            Dim pagamentoCopia As New PagamentoLancamentoServico(OrigemPagamento.OutrasNotas, TipoPagamento.CondicoesPagamentos, CInt(txt_Codigo.Text))
+            Dim pagamentoCopia As New PagamentoLancamentoServico(OrigemPagamento.OutrasNotas, TipoPagamento.Receber, CInt(txt_Codigo.Text))
             pagamentoCopia.CopiarPagamentos(OrigemPagamento.OutrasNotas, CInt(Codigo_Pesquisado), False)
 
             RSItens = Nothing

@@ -118,7 +118,7 @@ Partial Public Class frm_Outras_Notas
     Private Sub btnIntegrarMivorioZen_Click(sender As Object, e As EventArgs) Handles btnIntegrarMivorioZen.Click
         ' Sending to the document-storage integration runs only for a note that is launched and
         ' whose NF-e status is 100 (authorised use). Any other state makes the click do nothing.
-        If _statusLancamento = EStatusLancamento.Lancada And _statusNfe = EStatusNfe.Status100 Then
+        If _statusLancamento = EStatusLancamento.Lancada And _statusNfe = EStatusNfe.Autorizada Then
             ' frm_Chamou gets the "_Danfe" suffix before EnviarXmlQDrive runs, not the bare form
             ' name used by btn_Pesquisar_Click.
             frm_Chamou = Me.Name & "_Danfe"

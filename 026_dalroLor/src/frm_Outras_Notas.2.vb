@@ -15,7 +15,7 @@ Partial Public Class frm_Outras_Notas
     ''' </summary>
     Public _statusLancamento As EStatusLancamento = EStatusLancamento.Padrao
     Public _statusLancamentoFicticio As EStatusLancamento = EStatusLancamento.Padrao
-    Public _statusNfe As EStatusNfe = EStatusNfe.Padrao
+    Public _statusNfe As EStatusNfe = EStatusNfe.NaoEnviada
     ''' <summary>
     ''' Each form instance gets its own unopened recordsets, so two open forms do not share a
     ''' cursor.

@@ -50,7 +50,7 @@ Partial Public Class frm_Outras_Notas
             ' AndAlso binds tighter than OrElse. The barcode is made when the note is authorized,
             ' or the type is not 1, or it is cancelled and cancelled printing is allowed. CDouble
             ' throws on a non-numeric type, and the outer Catch reports it.
-            If _statusNfe = Enums.Faturamento.EStatusNfe.Autorizado OrElse CDouble(txt_Tipo_NFe.Text) <> 1 OrElse _statusNfe = Enums.Faturamento.EStatusNfe.Cancelada AndAlso (Variaveis.X_Permite_Impressao_Danfe_Cancelado) Then
+            If _statusNfe = Enums.Faturamento.EStatusNfe.Autorizada OrElse CDouble(txt_Tipo_NFe.Text) <> 1 OrElse _statusNfe = Enums.Faturamento.EStatusNfe.Cancelada AndAlso (Variaveis.X_Permite_Impressao_Danfe_Cancelado) Then
                 ' The image file name carries Sessao_ID, so each session writes its own barcode
                 ' file.
                 oNfe.Gera_Codigo_BarraNFE(ed_NFE.Text, My.Application.Info.DirectoryPath & "\NFe\Imagens\Barras_" & Variaveis.Sessao_ID & ".jpeg")
@@ -70,7 +70,7 @@ Partial Public Class frm_Outras_Notas
 
             ' Only a note that is both invoiced and authorized, or one of type 5, gets the
             ' "_Danfe" caller tag. Every other note is tagged "_Pre_Danfe".
-            If _statusLancamento = Enums.Faturamento.EStatusLancamento.Faturado And _statusNfe = Enums.Faturamento.EStatusNfe.Autorizado Then
+            If _statusLancamento = Enums.Faturamento.EStatusLancamento.Faturado And _statusNfe = Enums.Faturamento.EStatusNfe.Autorizada Then
                 Variaveis.frm_Chamou = Me.Name & "_Danfe"
 
                 ' X_Armazena_XML is compared as text, so any value other than the exact string

@@ -23,7 +23,7 @@ Partial Public Class frm_Outras_Notas
             situacao = "Inutilizada"
         ElseIf _statusNfe = Faturamento.EStatusNfe.Cancelada Then
             situacao = "Cancelada"
-        ElseIf {Faturamento.EStatusNfe.DenegadaEmitente, Faturamento.EStatusNfe.DenegadaDestinatario}.Contains(_statusNfe) Then
+        ElseIf {Faturamento.EStatusNfe.Denegada301, Faturamento.EStatusNfe.Denegada302}.Contains(_statusNfe) Then
             situacao = "Denegada"
         End If
         Return situacao

@@ -72,7 +72,7 @@ Partial Public Class frm_Outras_Notas
         Try
             _lancamentoServico = New PagamentoLancamentoServico(
                 OrigemPagamento.OutrasNotasEmitidas,
-                TipoPagamento.OutrasNotas,
+                TipoPagamento.Receber,
                 CodigoLancamento:=CInt(txt_Codigo.Text))
 
             ' The payment is generated before the instalments, which are split from it.
@@ -94,7 +94,7 @@ Partial Public Class frm_Outras_Notas
 
     Private Sub RecalcularPagamentos()
         Dim _PagamentoLancamentoServico As New PagamentoLancamentoServico(
-            OrigemPagamento.OutrasNotasEmitidas, TipoPagamento.OutrasNotas, CInt(txt_Codigo.Text))
+            OrigemPagamento.OutrasNotasEmitidas, TipoPagamento.Receber, CInt(txt_Codigo.Text))
 
         _PagamentoLancamentoServico.RecalcularPagamentos()
     End Sub

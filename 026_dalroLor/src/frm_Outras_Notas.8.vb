@@ -332,7 +332,7 @@ Partial Public Class frm_Outras_Notas
                 ' note code.
                 Dim pagamentos As New Negocios.Faturamento.PagamentoLancamentoServico(
                     Entities.Faturamento.OrigemPagamento.OutrasNotas,
-                    Entities.Faturamento.Enumeradores.TipoPagamento.Saida, CInt(txt_Codigo.Text))
+                    Entities.Faturamento.Enumeradores.TipoPagamento.Pagar, CInt(txt_Codigo.Text))
 
                 Me.lbl_FrPagto.Text = TbNotaEmitida.Fields("DS_FORMA_PAGAMENTO").Value & " " & pagamentos.ObterDescricoesTodosPagamentos()
 

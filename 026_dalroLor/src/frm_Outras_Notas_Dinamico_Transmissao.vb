@@ -174,7 +174,7 @@ Partial Public Class frm_Outras_Notas_Dinamico
         Try
             ' Each call replaces the service held in _lancamentoServico.
             _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.LancamentoNotaFiscal,
-                                                                        Enumeradores.TipoPagamento.ContasAReceber,
+                                                                        Enumeradores.TipoPagamento.Receber,
                                                                         codigoLancamento)
 
             _lancamentoServico.GerarPagamento()

@@ -14,7 +14,7 @@ Partial Public Class frm_Outras_Notas_Itens
     Inherits System.Windows.Forms.Form
 
     Dim _statusLancamento As Enums.Faturamento.EStatusLancamento = Enums.Faturamento.EStatusLancamento.NaoGerado
-    Dim _statusNfe As Enums.Faturamento.EStatusNfe = Enums.Faturamento.EStatusNfe.PendenteDigitacao
+    Dim _statusNfe As Enums.Faturamento.EStatusNfe = Enums.Faturamento.EStatusNfe.NaoEnviada
     ''' <summary>
     ''' Tax rates are kept as text and must be converted before any arithmetic.
     ''' </summary>

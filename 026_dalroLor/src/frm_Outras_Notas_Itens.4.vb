@@ -409,7 +409,7 @@ Partial Public Class frm_Outras_Notas_Itens
         ' UsuarioNaoResponsavelNaEntrada, take the automatic lot path; everything else is saved
         ' directly.
         If _loteServico.UsaControleLote(vCdProduto) _
-            AndAlso _loteServico.ObterTipoBuscaLoteAutomatica <> Enumeradores.TipoBuscaAutomaticaLote.UsuarioNaoResponsavelNaEntrada _
+            AndAlso _loteServico.ObterTipoBuscaLoteAutomatica <> Enumeradores.TipoBuscaAutomaticaLote.Nenhum _
             AndAlso My.Forms.frm_Outras_Notas.lbl_Operacao.Text = "SAÍDA" Then
 
             ' Within the lot path, only NF-e purposes 1 and 4 go through automatic lot saving;

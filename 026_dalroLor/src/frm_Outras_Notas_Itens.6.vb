@@ -496,7 +496,7 @@ Partial Public Class frm_Outras_Notas_Itens
             frm_Principal.st_Status.Text = "Aguarde... Calculando FCP."
             Application.DoEvents()
 
-            _fcpServico.CalcularImpostosFcpFcpSt(ed_Nota.Text, ed_Item.Text, txt_Produto.Text, ToInteger(txt_CME.Text, 0), ed_Entidade.Text, OrigemLancamento.NotasEmitidas)
+            _fcpServico.CalcularImpostosFcpFcpSt(ed_Nota.Text, ed_Item.Text, txt_Produto.Text, ToInteger(txt_CME.Text, 0), ed_Entidade.Text, OrigemLancamento.OutrasNotas)
 
 
             'REGRAS ADICIONAIS

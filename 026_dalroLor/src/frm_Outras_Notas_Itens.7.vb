@@ -136,7 +136,7 @@ Partial Public Class frm_Outras_Notas_Itens
 
             ' A new service instance is kept in the field for each call; payments are generated
             ' before instalments.
-            _lancamentoServico = New Mivorio.Empresarial.Negocios.Faturamento.PagamentoLancamentoServico(Mivorio.Empresarial.Entities.Faturamento.OrigemPagamento.OUTROS_ENTRADAS, TipoPagamento.Entrada, CInt(ed_Nota.Text))
+            _lancamentoServico = New Mivorio.Empresarial.Negocios.Faturamento.PagamentoLancamentoServico(Mivorio.Empresarial.Entities.Faturamento.OrigemPagamento.OUTROS_ENTRADAS, TipoPagamento.Pagar, CInt(ed_Nota.Text))
             _lancamentoServico.GerarPagamentoAutomaticamente(False, Nothing)
             _lancamentoServico.GerarParcelasAutomaticamente()
 
@@ -161,7 +161,7 @@ Partial Public Class frm_Outras_Notas_Itens
         ' This is outside any Try, so a non-numeric note number or a service error reaches the
         ' caller.
         Dim _pagamentoServico As _
-                New Mivorio.Empresarial.Negocios.Faturamento.PagamentoLancamentoServico(Mivorio.Empresarial.Entities.Faturamento.OrigemPagamento.OUTROS_ENTRADAS, TipoPagamento.Entrada, CInt(ed_Nota.Text))
+                New Mivorio.Empresarial.Negocios.Faturamento.PagamentoLancamentoServico(Mivorio.Empresarial.Entities.Faturamento.OrigemPagamento.OUTROS_ENTRADAS, TipoPagamento.Pagar, CInt(ed_Nota.Text))
         _pagamentoServico.RecalcularPagamentos()
 
     End Sub

@@ -124,7 +124,7 @@ Partial Public Class frm_Outras_Notas_Servicos
     ''' something assigns another value.
     ''' </summary>
     Dim _statusLancamento As EStatusLancamento = EStatusLancamento.NE
-    Dim _statusNfe As EStatusNfe = EStatusNfe.NE
+    Dim _statusNfe As EStatusNfe = EStatusNfe.NaoEnviada
     ''' <summary>
     ''' Each form instance creates its own Recordsets here, and they start closed. Reading fields or
     ''' moving the cursor before Open raises an ADODB error.

@@ -145,7 +145,7 @@ Partial Public Class frm_Pedidos
 
             ' The payment service is built from txt_Codigo.Text, and the copy targets the new
             ' order key.
-            _Pagamento_Servico = New PagamentoLancamentoServico(OrigemPagamento.Pedido, TipoPagamento.Pedido, txt_Codigo.Text)
+            _Pagamento_Servico = New PagamentoLancamentoServico(OrigemPagamento.Pedido, TipoPagamento.Receber, txt_Codigo.Text)
 
 
             _Pagamento_Servico.CopiarPagamentos(OrigemPagamento.Pedido, Codigo_Pesquisado, False)

@@ -240,7 +240,7 @@ Partial Public Class frm_Pedidos
             frm_Principal.st_Status.Text = "Gravação Concluída com Sucesso."
             ' Only advance-receipt payments are copied, from this order to the new quote. This
             ' must run after the header insert, because it needs the quote key.
-            Call New PagamentoLancamentoServico(OrigemPagamento.pedido, Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento.RecebimentoAntecipado, CInt(txt_Codigo.Text)).CopiarPagamentos(OrigemPagamento.Orcamento, CInt(Codigo_Orcamento), False)
+            Call New PagamentoLancamentoServico(OrigemPagamento.pedido, Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento.Receber, CInt(txt_Codigo.Text)).CopiarPagamentos(OrigemPagamento.Orcamento, CInt(Codigo_Orcamento), False)
 
             MsgBox("ORÇAMENTO-DAV GERADO COM SUCESSO, NÚMERO DE LANÇAMENTO: " & Codigo_Orcamento, MsgBoxStyle.Information, My.Application.Info.Title)
 

@@ -426,7 +426,7 @@ Partial Public Class frm_Pedidos
         ' Only a saved order has a code in txt_Codigo, so a new order skips this. The code must
         ' convert with Convert.ToInt32, so it must be numeric and fit in Int32.
         If txt_Codigo.Text <> "" Then
-            _lancamentoServico = New Negocios.Faturamento.PagamentoLancamentoServico(Mivorio.Empresarial.Entities.Faturamento.OrigemPagamento.Pedido, Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento.ReceberAReceber, Convert.ToInt32(txt_Codigo.Text))
+            _lancamentoServico = New Negocios.Faturamento.PagamentoLancamentoServico(Mivorio.Empresarial.Entities.Faturamento.OrigemPagamento.Pedido, Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento.Receber, Convert.ToInt32(txt_Codigo.Text))
             _lancamentoServico.ExcluirTodosPagamentos()
         End If
     End Sub

@@ -373,7 +373,7 @@ Partial Class frm_Pedidos
 
     Private Sub CopiarPagamentosNotaVendaGerada(codigoNota As Integer)
         ' Copies the order's receipts, taken from txt_Codigo, onto the generated outgoing note.
-        Dim pagamentos = New PagamentoLancamentoServico(OrigemPagamento.NotasSaida, TipoPagamento.Recebimento, CInt(txt_Codigo.Text))
+        Dim pagamentos = New PagamentoLancamentoServico(OrigemPagamento.NotasSaida, TipoPagamento.Receber, CInt(txt_Codigo.Text))
         pagamentos.CopiarPagamentos(OrigemPagamento.Pedidos, codigoNota, False)
     End Sub
 

@@ -9,7 +9,7 @@ Partial Public Class frm_Pedidos
 
     Private Sub GerarPagamentoAutomaticamente()
         Try
-            _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.Pedido, TipoPagamento.PagamentoLancamento, CInt(txt_Codigo.Text))
+            _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.Pedido, TipoPagamento.Receber, CInt(txt_Codigo.Text))
             _lancamentoServico.GerarPagamentoAutomaticamente()
         Catch ex As ValorMinimoPermitidoParcelaExcecao
             ' Payments are removed only on this error, so an order is not left with installments
@@ -27,7 +27,7 @@ Partial Public Class frm_Pedidos
 
     Private Sub RecalcularPagamentos()
         ' There is no Try here, so a non-numeric code or a service error reaches the caller.
-        Dim lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.Pedido, TipoPagamento.PagamentoLancamento, CInt(txt_Codigo.Text))
+        Dim lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.Pedido, TipoPagamento.Receber, CInt(txt_Codigo.Text))
         lancamentoServico.RecalcularPagamentos()
     End Sub
 

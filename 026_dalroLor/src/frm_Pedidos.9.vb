@@ -215,7 +215,7 @@ Partial Public Class frm_Pedidos
 
             ' The payment lookup converts txt_Codigo with CInt, so it must run after the order
             ' number has been copied into that box.
-            Dim pagamentoService = New Mivorio.Empresarial.Negocios.Faturamento.PagamentoLancamentoServico(OrigemPagamento.Pedido, Enumeradores.TipoPagamento.Venda, CInt(txt_Codigo.Text))
+            Dim pagamentoService = New Mivorio.Empresarial.Negocios.Faturamento.PagamentoLancamentoServico(OrigemPagamento.Pedido, Enumeradores.TipoPagamento.Receber, CInt(txt_Codigo.Text))
             ' Trim drops the joining space when one part is empty. For example, "30 DIAS" plus an
             ' empty second part gives "30 DIAS" and not "30 DIAS ".
             lbl_FrPagto.Text = Trim(TbPedidos.Fields("DS_FORMA_PAGAMENTO").Value & " " & pagamentoService.ObterDescricoesTodosPagamentos())

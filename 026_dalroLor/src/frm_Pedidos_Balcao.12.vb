@@ -651,7 +651,7 @@ Partial Public Class frm_Pedidos_Balcao
             ' Payments are copied from the order in txt_Codigo.Text to Codigo_Pesquisado. This
             ' step has no status message of its own, so the status bar still shows the services
             ' message while it runs.
-            Dim pagamentoLancamentoServico As New Negocios.Faturamento.PagamentoLancamentoServico(Entities.Faturamento.OrigemPagamento.Pedido, Entities.Faturamento.Enumeradores.TipoPagamento.Servico, CInt(txt_Codigo.Text))
+            Dim pagamentoLancamentoServico As New Negocios.Faturamento.PagamentoLancamentoServico(Entities.Faturamento.OrigemPagamento.Pedido, Entities.Faturamento.Enumeradores.TipoPagamento.Receber, CInt(txt_Codigo.Text))
             pagamentoLancamentoServico.CopiarPagamentos(Entities.Faturamento.OrigemPagamento.Pedido, Codigo_Pesquisado, False)
 
             frm_Principal.st_Status.Text = "Aguarde... Copiando Registro - Comissões."

@@ -258,7 +258,7 @@ Partial Public Class frm_Pedidos_Balcao
             ' still leaves the quote and the updated order status in place.
             Dim objPagamentoLancamentoServico As New Mivorio.Empresarial.Negocios.Faturamento.PagamentoLancamentoServico(
                 Mivorio.Empresarial.Entities.Faturamento.OrigemPagamento.LANCAMENTO,
-                Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento.ReceitasEDespesas,
+                Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento.Receber,
                 txt_Codigo.Text)
 
             objPagamentoLancamentoServico.CopiarPagamentos(

@@ -266,7 +266,7 @@ Partial Public Class frm_Pedidos_Balcao
 
                 ' Automatic lot lookup runs only when the material uses lot control and an
                 ' automatic search type is configured.
-                If _loteServico.UsaControleLote(codigoMaterial) AndAlso _loteServico.ObterTipoBuscaLoteAutomatica <> TipoBuscaAutomaticaLote.NaoSelecionado Then
+                If _loteServico.UsaControleLote(codigoMaterial) AndAlso _loteServico.ObterTipoBuscaLoteAutomatica <> TipoBuscaAutomaticaLote.Nenhum Then
                     btn_Editar.Enabled = True
                     BuscarLoteDisponivel()
                 End If
@@ -585,7 +585,7 @@ Partial Public Class frm_Pedidos_Balcao
                     frm_Principal.st_Status.Text = "Aguarde... Calculando FCP."
                     Application.DoEvents()
 
-                    _fcpServico.CalcularImpostosFcpFcpSt(txt_Codigo.Text, ed_Item.Text, txt_Produto.Text, ToInteger(Cod_CME, 0), txt_Cliente.Text, OrigemLancamento.TabelaPedidoItem, True)
+                    _fcpServico.CalcularImpostosFcpFcpSt(txt_Codigo.Text, ed_Item.Text, txt_Produto.Text, ToInteger(Cod_CME, 0), txt_Cliente.Text, OrigemLancamento.Pedido, True)
 
                     _pedidoServico.ValidarDescontoQuantidadeSubGrupo(lbl_Cod.Text, txt_Produto.Text)
                 End With

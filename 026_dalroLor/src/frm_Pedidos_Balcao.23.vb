@@ -62,7 +62,7 @@ Partial Public Class frm_Pedidos_Balcao
         Try
 
             ' Setting the constructor TabScheme = AutoDock 
-            tb.SetTabOrder(nMivorio.TabOrder.TabOrderManager.TabScheme.AutoDock)
+            tb.SetTabOrder(nMivorio.TabOrder.TabOrderManager.TabScheme.AcrossFirst)
 
 
             Procedures.Get_Permissao_Usuario(TbPermissoes, Me)
@@ -234,7 +234,7 @@ Partial Public Class frm_Pedidos_Balcao
 
             ' The tab order is applied again after Novo(0) has reset the form, so the order
             ' reflects the controls as they stand at that point.
-            tb.SetTabOrder(nMivorio.TabOrder.TabOrderManager.TabScheme.AutoDock)
+            tb.SetTabOrder(nMivorio.TabOrder.TabOrderManager.TabScheme.AcrossFirst)
 
             Procedures.ConfigurarExibicaoColunasGrid(Me.Name, dgv_Detalhamento, False)
             Variaveis.SalvouConfiguracaoColunasGrid = False
@@ -450,7 +450,7 @@ Partial Public Class frm_Pedidos_Balcao
         ' An unsaved order has no code and no payments to delete. A non-numeric code makes
         ' Convert.ToInt32 throw.
         If txt_Codigo.Text <> "" Then
-            _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.PedidoVenda, TipoPagamento.LancamentoNota, Convert.ToInt32(txt_Codigo.Text))
+            _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.PedidoVenda, TipoPagamento.Receber, Convert.ToInt32(txt_Codigo.Text))
             _lancamentoServico.ExcluirTodosPagamentos()
         End If
     End Sub

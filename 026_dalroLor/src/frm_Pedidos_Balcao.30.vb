@@ -212,7 +212,7 @@ Partial Public Class frm_Pedidos_Balcao
 
     Private Sub CopiarPagamentosNotaVendaGerada(codigoNota As Integer)
 
-        Dim pagamentoServico As New PagamentoLancamentoServico(OrigemPagamento.PedidoBalcao, TipoPagamento.Venda, CInt(txt_Codigo.Text))
+        Dim pagamentoServico As New PagamentoLancamentoServico(OrigemPagamento.PedidoBalcao, TipoPagamento.Receber, CInt(txt_Codigo.Text))
 
         If Variaveis.Codigo_Pesquisado > 0 Then
             pagamentoServico.CopiarPagamentos(OrigemPagamento.Faturamento, codigoNota, False)

@@ -27,7 +27,7 @@ Partial Public Class frm_Pedidos_Balcao
             ' CInt throws on empty or non-numeric code text; here the general handler below
             ' catches it.
             _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.Pedido,
-                                                                TipoPagamento.Pagamento,
+                                                                TipoPagamento.Receber,
                                                                 CInt(txt_Codigo.Text))
 
             ' The payment has to exist before its instalments are generated, so these two calls
@@ -59,7 +59,7 @@ Partial Public Class frm_Pedidos_Balcao
     ''' </summary>
     Private Sub RecalcularPagamentos()
         Dim servico = New PagamentoLancamentoServico(OrigemPagamento.Pedido,
-                                                     TipoPagamento.Pagamento,
+                                                     TipoPagamento.Receber,
                                                      CInt(txt_Codigo.Text))
         servico.RecalcularPagamentos()
     End Sub

@@ -123,7 +123,7 @@ Partial Public Class frm_Pedidos_Balcao
 
             ' This needs txt_Codigo already filled from CD_PEDIDO, because the payment
             ' descriptions are looked up by that order code.
-            Dim pagamentoServico = New PagamentoLancamentoServico(OrigemPagamento.nfe, TipoPagamento.Recebimento, txt_Codigo.Text)
+            Dim pagamentoServico = New PagamentoLancamentoServico(OrigemPagamento.nfe, TipoPagamento.Receber, txt_Codigo.Text)
 
             lbl_FrPagto.Text = Trim(Rst.Fields("DS_FORMA_PAGAMENTO").Value & " " & pagamentoServico.ObterDescricoesTodosPagamentos)
             If Not IsDBNull(Rst.Fields("DS_LOGIN").Value) Then lbl_Usuario.Text = Rst.Fields("DS_LOGIN").Value

@@ -572,7 +572,7 @@ Partial Public Class frm_Pedidos_Itens
         Integer.TryParse(txt_Produto.Text, produtoId)
         ' Both conditions are needed to take the automatic lot path. Otherwise the item is saved
         ' directly.
-        If _loteServico.UsaControleLote(produtoId) AndAlso _loteServico.ObterTipoBuscaLoteAutomatica <> Enumeradores.TipoBuscaAutomaticaLote.Nenhuma Then
+        If _loteServico.UsaControleLote(produtoId) AndAlso _loteServico.ObterTipoBuscaLoteAutomatica <> Enumeradores.TipoBuscaAutomaticaLote.Nenhum Then
             AutomatizaControleLotes()
             Exit Sub
         End If

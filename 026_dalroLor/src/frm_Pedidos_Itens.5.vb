@@ -307,13 +307,13 @@ Partial Public Class frm_Pedidos_Itens
                                     Else
 
                                         Nr_Quantidade_Pendente = Sum_Campo_Tabela("NR_QUANTIDADE", "SEL_PEDIDOS_ITENS", "CD_MATERIAL = " & txt_Produto.Text & _
-                                                                                                                                        If(Not _loteServico.UsaControleLote(IdProduto) OrElse _loteServico.ObterTipoBuscaLoteAutomatica() = TipoBuscaAutomaticaLote.AlturaCorte, " AND CD_LOTE = " & txt_Lote.Text, "") & " AND " &
+                                                                                                                                        If(Not _loteServico.UsaControleLote(IdProduto) OrElse _loteServico.ObterTipoBuscaLoteAutomatica() = TipoBuscaAutomaticaLote.Nenhum, " AND CD_LOTE = " & txt_Lote.Text, "") & " AND " &
                                                                                                                                         "X_FINALIZACAO = 0 AND " & _
                                                                                                                                         "X_PERDIDO = 0 AND " & _
                                                                                                                                         "X_ORCAMENTO = 0 AND " & _
                                                                                                                                         "CD_EMPRESA = " & Codigo_Empresa & " AND " & _
                                                                                                                                         "CD_FILIAL = " & Codigo_Filial & _
-                                                                                                                                        If(Not _loteServico.UsaControleLote(IdProduto) OrElse _loteServico.ObterTipoBuscaLoteAutomatica() = TipoBuscaAutomaticaLote.AlturaCorte, " AND CD_PEDIDO <> " & CLng(ed_Pedido.Text), ""))
+                                                                                                                                        If(Not _loteServico.UsaControleLote(IdProduto) OrElse _loteServico.ObterTipoBuscaLoteAutomatica() = TipoBuscaAutomaticaLote.Nenhum, " AND CD_PEDIDO <> " & CLng(ed_Pedido.Text), ""))
                                     End If
 
                                     If Not IsNumeric(Nr_Quantidade_Pendente) Then
@@ -344,7 +344,7 @@ Partial Public Class frm_Pedidos_Itens
 
                                     If nrQuantidadeAtual > nrEstoqueAtual Then
 
-                                        If Not _loteServico.UsaControleLote(IdProduto) OrElse _loteServico.ObterTipoBuscaLoteAutomatica() = TipoBuscaAutomaticaLote.AlturaCorte Then
+                                        If Not _loteServico.UsaControleLote(IdProduto) OrElse _loteServico.ObterTipoBuscaLoteAutomatica() = TipoBuscaAutomaticaLote.Nenhum Then
 
                                             If Not _loteServico.MensagemInclusaoSemEstoque(X_Alerta_Estoque, IdProduto, CDec(Ds_Estoque.Tables(0).Rows(0).Item("NR_ESTOQUE")), CDec(NrQuantidadePedido), CType(txt_CME.Text, Integer)) Then
                                                 txt_NrQuantidade.Focus()

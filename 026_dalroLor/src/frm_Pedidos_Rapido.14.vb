@@ -191,7 +191,7 @@ Partial Class frm_Pedidos_Rapido
 
             ' The source order is taken from txt_Codigo, not lbl_Cod, and CType throws if that
             ' text is not numeric. The target is the new key.
-            Call New Mivorio.Empresarial.Negocios.Faturamento.PagamentoLancamentoServico(Mivorio.Empresarial.Entities.Faturamento.OrigemPagamento.Pedido, Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento.frmPedido, CType(txt_Codigo.Text, Integer)).CopiarPagamentos(Mivorio.Empresarial.Entities.Faturamento.OrigemPagamento.Pedido, CInt(Codigo_Pesquisado), False)
+            Call New Mivorio.Empresarial.Negocios.Faturamento.PagamentoLancamentoServico(Mivorio.Empresarial.Entities.Faturamento.OrigemPagamento.Pedido, Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento.Receber, CType(txt_Codigo.Text, Integer)).CopiarPagamentos(Mivorio.Empresarial.Entities.Faturamento.OrigemPagamento.Pedido, CInt(Codigo_Pesquisado), False)
 
             frm_Principal.st_Status.Text = "Aguarde... Atualizando Totais."
 

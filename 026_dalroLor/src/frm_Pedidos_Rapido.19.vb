@@ -226,7 +226,7 @@ Partial Public Class frm_Pedidos_Rapido
 
             ' Deve atualizar lote
             If _loteServico.UsaControleLote(produtoCodigoTemp) Then
-                If (_loteServico.ObterTipoBuscaLoteAutomatica() <> TipoBuscaAutomaticaLote.NaoUsaBuscaAutomatica) Then
+                If (_loteServico.ObterTipoBuscaLoteAutomatica() <> TipoBuscaAutomaticaLote.Nenhum) Then
                     ' The edit button is enabled before the automatic batch search runs.
                     btn_Editar.Enabled = True
                     BuscarLoteDisponivel()
@@ -531,7 +531,7 @@ Partial Public Class frm_Pedidos_Rapido
                 End If
 
                 ' =============================[ F C P ]=============================
-                _fcpServico.CalcularImpostosFcpFcpSt(CInt(txt_Codigo.Text), CInt(ed_Item.Text), CInt(txt_Produto.Text), Funcoes.ToInteger(txt_CME.Text, 0), CInt(txt_Cliente.Text), Mivorio.Empresarial.Negocios.Fcp.Enum.OrigemLancamento.Pedido_Itens, False)
+                _fcpServico.CalcularImpostosFcpFcpSt(CInt(txt_Codigo.Text), CInt(ed_Item.Text), CInt(txt_Produto.Text), Funcoes.ToInteger(txt_CME.Text, 0), CInt(txt_Cliente.Text), Mivorio.Empresarial.Negocios.Fcp.Enum.OrigemLancamento.Pedido, False)
                 ' ===================================================================
 
                 ' ===================================================================

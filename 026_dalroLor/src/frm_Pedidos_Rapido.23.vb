@@ -86,7 +86,7 @@ Partial Public Class frm_Pedidos_Rapido
         Integer.TryParse(Me.txt_Produto.Text, cdProduto)
 
         If _loteServico.UsaControleLote(cdProduto) AndAlso
-            _loteServico.ObterTipoBuscaLoteAutomatica() <> TipoBuscaAutomaticaLote.NAO_UTILIZAR_BUSCA_AUTOMATICA Then
+            _loteServico.ObterTipoBuscaLoteAutomatica() <> TipoBuscaAutomaticaLote.Nenhum Then
 
             Me.AutomatizaControleLotes()
 

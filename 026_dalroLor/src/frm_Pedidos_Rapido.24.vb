@@ -355,7 +355,7 @@ Partial Public Class frm_Pedidos_Rapido
         ' Payments are deleted only for an order that already has a code. Convert.ToInt32 throws
         ' on non-numeric text, and the caller's general catch handles it.
         If txt_Codigo.Text <> "" Then
-            _lancamentoServico = New Mivorio.Empresarial.Negocios.Faturamento.PagamentoLancamentoServico(Mivorio.Empresarial.Entities.Faturamento.OrigemPagamento.OrdemVenda, Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento.PAR, Convert.ToInt32(txt_Codigo.Text))
+            _lancamentoServico = New Mivorio.Empresarial.Negocios.Faturamento.PagamentoLancamentoServico(Mivorio.Empresarial.Entities.Faturamento.OrigemPagamento.OrdemVenda, Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento.Receber, Convert.ToInt32(txt_Codigo.Text))
             _lancamentoServico.ExcluirTodosPagamentos()
         End If
 

@@ -40,13 +40,13 @@ Partial Public Class frm_Pedidos_Rapido
     ''' </summary>
     Private Sub RecalcularPagamentos()
         ' CInt throws on an empty or non-numeric code, and here it is not caught.
-        Dim lancamentoServico As PagamentoLancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.Pedido, TipoPagamento.AReceber, CInt(txt_Codigo.Text))
+        Dim lancamentoServico As PagamentoLancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.Pedido, TipoPagamento.Receber, CInt(txt_Codigo.Text))
         lancamentoServico.RecalcularPagamentos()
     End Sub
 
     Private Sub GerarPagamentoAutomaticamente()
         Try
-            _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.Pedido, TipoPagamento.AReceber, CInt(txt_Codigo.Text))
+            _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.Pedido, TipoPagamento.Receber, CInt(txt_Codigo.Text))
             ' Payments are generated before their instalments. A non-numeric code is caught below
             ' and only reported.
             _lancamentoServico.GerarPagamentoAutomaticamente(False, Nothing)

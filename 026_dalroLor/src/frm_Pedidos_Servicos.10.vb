@@ -256,7 +256,7 @@ Partial Public Class frm_Pedidos_Servicos
 
     Private Sub GerarPagamentoAutomaticamente()
         Try
-            _lancamentoServico = New PagamentoLancamentoServico(Mivorio.Empresarial.Entities.Faturamento.OrigemPagamento.Pedido, Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento.Recebimento, Convert.ToInt32(ed_Pedido.Text))
+            _lancamentoServico = New PagamentoLancamentoServico(Mivorio.Empresarial.Entities.Faturamento.OrigemPagamento.Pedido, Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento.Receber, Convert.ToInt32(ed_Pedido.Text))
             _lancamentoServico.GerarPagamentoAutomaticamente(False, Nothing)
         Catch ex As ValorMinimoPermitidoParcelaExcecao
             Dim pedido = _pedidoServico.BuscarPedido(CInt(ed_Pedido.Text))

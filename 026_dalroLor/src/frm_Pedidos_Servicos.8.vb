@@ -80,7 +80,7 @@ Partial Public Class frm_Pedidos_Servicos
         Dim _tabOrderMgr As New TabOrderManager(Me)
 
         Try
-            Dim _numeracao As TabOrderManager.TabScheme = TabOrderManager.TabScheme.LeftToRightThenTopToBottom
+            Dim _numeracao As TabOrderManager.TabScheme = TabOrderManager.TabScheme.AcrossFirst
             _tabOrderMgr.SetTabOrder(_numeracao)
             _repositorioFaturamento = New FaturamentoRepositorio(Mivorio.Empresarial.DBO.RepositorioBaseEmpresarial.ObterInstancia)
             _pedidoServico = New Faturamento.PedidoServico(Mivorio.Empresarial.DBO.RepositorioBaseEmpresarial.ObterInstancia, IoC.Kernel.Get(Of Mivorio.Empresarial.BD.BancoContexto)())

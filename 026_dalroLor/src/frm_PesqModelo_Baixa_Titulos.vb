@@ -362,7 +362,7 @@ Public Class frm_PesqModelo_Baixa_Titulos
     Private Sub frm_PesqModelo_Baixa_Titulos_Load(sender As Object, e As EventArgs) Handles Me.Load
         Dim TabulationSet As nMivorio.TabOrder.TabOrderManager = New nMivorio.TabOrder.TabOrderManager(Me)
         Try
-            TabulationSet.SetTabOrder(nMivorio.TabOrder.TabOrderManager.TabScheme.DataBound)
+            TabulationSet.SetTabOrder(nMivorio.TabOrder.TabOrderManager.TabScheme.AcrossFirst)
 
             Call Alinha_Header()
 

@@ -147,7 +147,7 @@ Public Class frm_Plano_Contas_AFI_OT
     Private Sub frm_Plano_Contas_AFI_OT_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim tabOrderManager As TabOrderManager = New TabOrderManager(Me)
         Try
-            Const AutoAssign As TabOrderManager.TabScheme = TabOrderManager.TabScheme.AutoFocusCycle
+            Const AutoAssign As TabOrderManager.TabScheme = TabOrderManager.TabScheme.AcrossFirst
             tabOrderManager.SetTabOrder(AutoAssign)
             '
             Get_Permissao_Usuario(TbPermissoes, Me)

@@ -920,7 +920,7 @@ Public Class frm_Plano_Contas_Gerencial
     Private Sub frm_Plano_Contas_Gerencial_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim oManager As nMivorio.TabOrder.TabOrderManager = New nMivorio.TabOrder.TabOrderManager(Me)
         Try
-            Dim tscheme As nMivorio.TabOrder.TabOrderManager.TabScheme = nMivorio.TabOrder.TabOrderManager.TabScheme.Auto
+            Dim tscheme As nMivorio.TabOrder.TabOrderManager.TabScheme = nMivorio.TabOrder.TabOrderManager.TabScheme.AcrossFirst
             oManager.SetTabOrder(tscheme)
 
             ' Permissions are loaded first because Controla_Botoes, reached through Novo(0) below,

@@ -638,7 +638,7 @@ Public Class frm_Produto_Produzido_Custos_Agregados
         Try
             Dim scheme As TabOrderManager.TabScheme
 
-            scheme = TabOrderManager.TabScheme.LeftToRightTopToBottom
+            scheme = TabOrderManager.TabScheme.AcrossFirst
 
             manager.SetTabOrder(scheme)
 

@@ -181,7 +181,7 @@ Partial Public Class frm_Rel_Faturamento
             _contexto = IoC.Kernel.Get(Of BancoContexto)()
             _tabelaPrecoServico = New TabelaPrecoServico(RepositorioBaseEmpresarial.ObterInstancia)
 
-            Schema = nMivorio.TabOrder.TabOrderManager.TabScheme.Schema1
+            Schema = nMivorio.TabOrder.TabOrderManager.TabScheme.AcrossFirst
             TOrder.SetTabOrder(Schema)
 
             ' Permissions are loaded into TbPermissoes before the menu and settings are set up.

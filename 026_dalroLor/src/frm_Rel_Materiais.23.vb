@@ -434,7 +434,7 @@ Partial Public Class frm_Rel_Materiais
                 txt_DtFinal.Text = Busca_DataHora_Servidor(1)
                 ' Both branches apply the Column scheme again because the panel's visibility
                 ' changed, which changes the controls in the tab sequence.
-                Me.Schema = TabOrderManager.TabScheme.Column
+                Me.Schema = TabOrderManager.TabScheme.DownFirst
                 Call TOrder.SetTabOrder(Me.Schema)
             Else
                 pnl_DiasSemMovimento.Enabled = False
@@ -442,7 +442,7 @@ Partial Public Class frm_Rel_Materiais
                 ' Takes up to 24 characters from position 14 of the status-bar period text, so the
                 ' end date must sit there.
                 txt_DtFinal.Text = Mid(frm_Principal.st_Periodo.Text, 14, 24)
-                Me.Schema = TabOrderManager.TabScheme.Column
+                Me.Schema = TabOrderManager.TabScheme.DownFirst
                 Call TOrder.SetTabOrder(Me.Schema)
             End If
 

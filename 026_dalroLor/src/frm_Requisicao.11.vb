@@ -150,7 +150,7 @@ Partial Public Class frm_Requisicao
             _contexto = IoC.Kernel.Get(Of BancoContexto)()
 
             ' Tab order runs left to right across a row, then down to the next row.
-            Layout = TabOrderManager.TabScheme.LeftRightUpDown
+            Layout = TabOrderManager.TabScheme.AcrossFirst
 
             Ordenador.SetTabOrder(Layout)
 

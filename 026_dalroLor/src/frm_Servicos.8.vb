@@ -313,7 +313,7 @@ Partial Public Class frm_Servicos
         Try
 
             With _tabOrder
-                Dim _tabScheme = nMivorio.TabOrder.TabOrderManager.TabScheme.ColumnsFirst
+                Dim _tabScheme = nMivorio.TabOrder.TabOrderManager.TabScheme.DownFirst
                 .SetTabOrder(_tabScheme)
             End With
 

@@ -180,7 +180,7 @@ Partial Public Class frm_Tabela_Contabil
 
         Try
 
-            tabScheme = nMivorio.TabOrder.TabOrderManager.TabScheme.TabLeftRightTopBottom
+            tabScheme = nMivorio.TabOrder.TabOrderManager.TabScheme.AcrossFirst
 
             tbo.SetTabOrder(tabScheme)
 

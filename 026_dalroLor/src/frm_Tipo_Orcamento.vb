@@ -562,7 +562,7 @@ Public Class frm_Tipo_Orcamento
         Dim tSchemeTag As TabOrderManager.TabScheme
         Dim oTabOrderManager As New TabOrderManager(Me)
         Try
-            tSchemeTag = TabScheme.SchemeTab
+            tSchemeTag = TabScheme.AcrossFirst
             oTabOrderManager.SetTabOrder(tSchemeTag)
 
             ' Permissions must be loaded before Novo(0), because Controla_Botoes reads

@@ -3,9 +3,11 @@ using LinqToDB;
 using LinqToDB.Data;
 using Mivorio.Empresarial.BD;
 using Mivorio.Empresarial.DBO;
+using Mivorio.Empresarial.Repositorio.Cadastros;
 using Mivorio.Empresarial.Repositorio.ConfiguracoesEmpresa;
 using Mivorio.Empresarial.Repositorio.Faturamentos;
 using Mivorio.Empresarial.Repositorio.Financeiro;
+using Mivorio.Empresarial.Repositorio.Materiais;
 using MivorioEmpresarial.Tests.BancoDados;
 using MivorioEmpresarial.Tests.Servicos;
 using Xunit;
@@ -117,6 +119,47 @@ VALUES (79, 1, TRUE, 2), (79, 2, FALSE, 0)");
 
             Assert.Equal(0, Valor<int>("SELECT COUNT(*) FROM TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS WHERE CD_LANCAMENTO IN (7901, 7902) AND (X_BOLETO_AGRUPADO OR CD_LANCAMENTO_AGRUPADO IS NOT NULL)"));
             Assert.Equal(7991, Valor<int>("SELECT CD_LANCAMENTO_AGRUPADO FROM TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS WHERE CD_LANCAMENTO = 7903"));
+        }
+
+        [Fact]
+        public void CustoDeReposicaoVaiSoParaAsFichasQueCalculamPorReposicao()
+        {
+            BancoServicos.Executar(@"INSERT INTO TBL_MATERIAIS_FICHA_TECNICA (CD_MATERIAL, CD_MATERIAL_FICHA_TECNICA, CD_TIPO_CUSTO, VL_CUSTO) VALUES
+(7901, 7950, '4', 1), (7902, 7950, '3', 1), (7903, 7951, '4', 1)");
+
+            new MaterialRepositorio(RepositorioBaseEmpresarial.ObterInstancia).AtualizarValorReposicaoFichaTecnicaEntradas(12.5m, 7950);
+
+            Assert.Equal(12.5m, Valor<decimal>("SELECT VL_CUSTO FROM TBL_MATERIAIS_FICHA_TECNICA WHERE CD_MATERIAL = 7901"));
+            Assert.Equal(1m, Valor<decimal>("SELECT VL_CUSTO FROM TBL_MATERIAIS_FICHA_TECNICA WHERE CD_MATERIAL = 7902"));
+            Assert.Equal(1m, Valor<decimal>("SELECT VL_CUSTO FROM TBL_MATERIAIS_FICHA_TECNICA WHERE CD_MATERIAL = 7903"));
+        }
+
+        [Fact]
+        public void ClassificacaoEscolhidaFicaSoNaEntidade()
+        {
+            BancoServicos.Executar("INSERT INTO TBL_ENTIDADES (CD_ENTIDADE, CD_CLASSIFICACAO) VALUES (7901, 1), (7902, 1)");
+
+            new EntidadeRepositorio(RepositorioBaseEmpresarial.ObterInstancia).AtualizaClassificacaoEntidade(5, 7901);
+
+            Assert.Equal(5, Valor<int>("SELECT CD_CLASSIFICACAO FROM TBL_ENTIDADES WHERE CD_ENTIDADE = 7901"));
+            Assert.Equal(1, Valor<int>("SELECT CD_CLASSIFICACAO FROM TBL_ENTIDADES WHERE CD_ENTIDADE = 7902"));
+        }
+
+        [Fact]
+        public void ObservacaoDaGradeDoPedidoVemDoEstadoEDaClassificacaoDoCliente()
+        {
+            // Customer 7901 (state 7901, classification 2) orders materials 7901 and 7903 (grid 7901) and 7902 (grid 7902).
+            BancoServicos.Executar(@"INSERT INTO TBL_ENDERECO_CIDADES (CD_CIDADE, CD_ESTADO) VALUES (7901, 7901);
+INSERT INTO TBL_ENTIDADES (CD_ENTIDADE, CD_CIDADE, CD_CLASSIFICACAO) VALUES (7901, 7901, 2);
+INSERT INTO TBL_MATERIAIS (CD_MATERIAL, CD_GRADE_TRIBUTARIA) VALUES (7901, 7901), (7902, 7902), (7903, 7901);
+INSERT INTO TBL_GRADE_TRIBUTARIA_ITENS (CD_GRADE, CD_ESTADO, CD_CLASSIFICACAO, DS_OBSERVACOES) VALUES
+(7901, 7901, 2, 'ICMS diferido'), (7901, 7902, 2, 'Outro estado'), (7901, 7901, 3, 'Outra classificacao'), (7902, 7901, 2, 'Isento');
+INSERT INTO TBL_PEDIDOS (CD_PEDIDO, CD_CLIENTE) VALUES (7901, 7901);
+INSERT INTO TBL_PEDIDOS_ITENS (CD_PEDIDO, CD_ITEM, CD_MATERIAL) VALUES (7901, 1, 7901), (7901, 2, 7902), (7901, 3, 7903)");
+
+            var observacao = new MaterialRepositorio(RepositorioBaseEmpresarial.ObterInstancia).ObterObservacaoGradeTributaria(7901);
+
+            Assert.Equal("ICMS diferido, Isento", observacao);
         }
     }
 }

@@ -72,7 +72,7 @@ INSERT INTO TBL_NOTAS_FATURAMENTO_PARCELAS (CD_LANCAMENTO, NR_PARCELA, VL_PARCEL
         [Fact]
         public void GeraOPagamentoEAsParcelasDoPedidoPelosDiasDaForma()
         {
-            var servico = new PagamentoLancamentoServico(OrigemPagamento.Pedido, TipoPagamento.AReceber, 7001);
+            var servico = new PagamentoLancamentoServico(OrigemPagamento.Pedido, TipoPagamento.Receber, 7001);
 
             servico.GerarPagamentoAutomaticamente(false, null);
 
@@ -91,7 +91,7 @@ INSERT INTO TBL_NOTAS_FATURAMENTO_PARCELAS (CD_LANCAMENTO, NR_PARCELA, VL_PARCEL
         [Fact]
         public void ADiferencaVaiParaAPrimeiraParcelaQuandoAFormaPede()
         {
-            var servico = new PagamentoLancamentoServico(OrigemPagamento.Pedido, TipoPagamento.Pedido, 7002);
+            var servico = new PagamentoLancamentoServico(OrigemPagamento.Pedido, TipoPagamento.Receber, 7002);
 
             servico.GerarPagamentoAutomaticamente();
 
@@ -101,7 +101,7 @@ INSERT INTO TBL_NOTAS_FATURAMENTO_PARCELAS (CD_LANCAMENTO, NR_PARCELA, VL_PARCEL
         [Fact]
         public void ParcelaAbaixoDoMinimoDaFormaLancaExcecaoEATelaRemoveOsPagamentos()
         {
-            var servico = new PagamentoLancamentoServico(OrigemPagamento.Pedido, TipoPagamento.AReceber, 7003);
+            var servico = new PagamentoLancamentoServico(OrigemPagamento.Pedido, TipoPagamento.Receber, 7003);
 
             var excecao = Assert.Throws<ValorMinimoPermitidoParcelaExcecao>(() => servico.GerarPagamentoAutomaticamente(false, null));
             Assert.Contains("50", excecao.Message);
@@ -116,7 +116,7 @@ INSERT INTO TBL_NOTAS_FATURAMENTO_PARCELAS (CD_LANCAMENTO, NR_PARCELA, VL_PARCEL
         [Fact]
         public void RecalculaAoMudarOTotalECopiaOsPagamentosParaANota()
         {
-            var servico = new PagamentoLancamentoServico(OrigemPagamento.Pedido, TipoPagamento.AReceber, 7004);
+            var servico = new PagamentoLancamentoServico(OrigemPagamento.Pedido, TipoPagamento.Receber, 7004);
             servico.GerarPagamento(200m);
             var pix = servico.AdicionarNovoPagamento(new Pagamento { CodigoFormaPagamento = 33, CodigoCarteira = 5, Valor = 30m });
             Assert.Equal(20m, servico.CalcularValorRestante(0m));

@@ -30,7 +30,6 @@ namespace MivorioEmpresarial.Tests.Servicos
             BancoServicos.Preparar(banco);
             BancoServicos.CompletarColunas<Empresa>();
             BancoServicos.CompletarColunas<Filial>();
-            BancoServicos.CompletarColunas<Mivorio.Empresarial.BD.Tabelas.Entidade>();
             BancoServicos.Executar("CREATE TABLE IF NOT EXISTS TBL_CONFIGURACOES_PEDIDOS (CD_CONFIGURACAO INTEGER NOT NULL PRIMARY KEY)");
             BancoServicos.CompletarColunas<ConfiguracaoPedidoTabela>();
             BancoServicos.Executar(@"

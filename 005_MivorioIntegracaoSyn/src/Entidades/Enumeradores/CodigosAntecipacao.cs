@@ -152,7 +152,6 @@ namespace Mivorio.IntegracaoSyn.Entidades.Enumeradores
     {
         AVista = 0,
         APrazo = 1,
-        SemPagamento = 9,
-        Vista = AVista, A_Vista = AVista, A_prazo = APrazo, Sem_Pagamento = SemPagamento
+        SemPagamento = 9
     }
 }

@@ -2,19 +2,11 @@ namespace Mivorio.Empresarial.BD.Enumeradores
 {
     /// <summary>
     /// The automatic lot search of the invoicing settings (TBL_NOTAS_FATURAMENTO_CONFIGURACOES.NR_BUSCAR_LOTE_AUTOMATICAMENTE):
-    /// 1 takes the lots by entry date, 2 by expiry date, 0 leaves the lot to the user. The screens name the
-    /// "no automatic search" value in several ways; they all stand for 0.
+    /// 1 takes the lots by entry date, 2 by expiry date, 0 leaves the lot to the user.
     /// </summary>
     public enum TipoBuscaAutomaticaLote
     {
         Nenhum = 0,
-        Nenhuma = Nenhum,
-        NAO = Nenhum,
-        NaoSelecionado = Nenhum,
-        NaoUsaBuscaAutomatica = Nenhum,
-        NaoUtilizaBusca = Nenhum,
-        UsuarioNaoResponsavelNaEntrada = Nenhum,
-        AlturaCorte = Nenhum,
         DataEntrada = 1,
         DataVencimento = 2,
     }

@@ -7,7 +7,7 @@ namespace Mivorio.Empresarial.BD.Tabelas
     public partial class Material
     {
         [Column("AL_ICMS_DENTRO_UF")]
-        public decimal? AliquotaIcmsDentroUf { get; set; }
+        public decimal AliquotaIcmsDentroUf { get; set; }
 
         [Column("CD_GRADE_TRIBUTARIA")]
         public int? CodigoGradeTributaria { get; set; }

@@ -15,17 +15,5 @@ namespace Mivorio.Empresarial.Entities.Entidades
         public string Telefone { get; set; }
         public int CodigoCidade { get; set; }
         public int? CodigoClassificacao { get; set; }
-
-        public string NomeFantasia { get; set; }
-
-        public string Logradouro { get; set; }
-
-        public string Email { get; set; }
-
-        public string InscricaoEstadual { get; set; }
-
-        public string InscricaoMunicipal { get; set; }
-
-        public bool Ativo { get; set; }
     }
 }

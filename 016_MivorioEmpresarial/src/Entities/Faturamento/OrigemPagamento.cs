@@ -6,7 +6,6 @@ namespace Mivorio.Empresarial.Entities.Faturamento
         Pedido = 1,
         Orcamento = 2,
         Faturamento = 3,
-        NotaFaturamento = Faturamento,
         NotaFiscal = 4,
         OutrasNotas = 5,
         OrdemServico = 6,

@@ -9,13 +9,12 @@ using Mivorio.Empresarial.Entities.Entidades;
 namespace Mivorio.Empresarial.Repositorio.Cadastros
 {
     /// <summary>The registered entities (TBL_ENTIDADES), their cities, delivery addresses and classifications.</summary>
-    public class EntidadeRepositorio
+    public partial class EntidadeRepositorio
     {
         private const string ColunasEntidade =
             "CD_ENTIDADE AS Codigo, DS_NOME AS Nome, NR_CPFCNPJ AS NumeroCPFCNPJ, NR_CPFCNPJSEM_FORMATACAO AS NumeroCPFCNPJSemFormatacao, " +
             "DS_ENDERECO AS Endereco, NR_ENDERECO AS NumeroEndereco, DS_COMPLEMENTO AS DescricaoComplemento, DS_BAIRRO AS Bairro, DS_CEP AS CEP, " +
-            "DS_TELEFONE AS Telefone, CD_CIDADE AS CodigoCidade, CD_CLASSIFICACAO AS CodigoClassificacao, DS_NOME_FANTASIA AS NomeFantasia, " +
-            "DS_LOGRADOURO AS Logradouro, DS_EMAIL AS Email, DS_INSCRICAO_ESTADUAL AS InscricaoEstadual, DS_INSCRICAO_MUNICIPAL AS InscricaoMunicipal, X_ATIVO AS Ativo";
+            "DS_TELEFONE AS Telefone, CD_CIDADE AS CodigoCidade, CD_CLASSIFICACAO AS CodigoClassificacao";
 
         private sealed class Endereco
         {

@@ -9,7 +9,7 @@ using Mivorio.Empresarial.DBO;
 namespace Mivorio.Empresarial.Repositorio.FilialRepositorio
 {
     /// <summary>The company's branches (TBL_EMPRESAS_FILIAIS) and their settings.</summary>
-    public class FilialRepositorio
+    public partial class FilialRepositorio
     {
         public FilialRepositorio(IRepositorioBase repositorio)
         {

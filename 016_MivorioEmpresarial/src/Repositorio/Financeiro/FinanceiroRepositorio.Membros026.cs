@@ -2,6 +2,8 @@ using System.Linq;
 using LinqToDB;
 using LinqToDB.Data;
 using Mivorio.Empresarial.BD;
+using Mivorio.Empresarial.BD.Tabelas;
+using Mivorio.Empresarial.BD.Tabelas.MercosMobile;
 
 namespace Mivorio.Empresarial.Repositorio.Financeiro
 {
@@ -46,6 +48,20 @@ namespace Mivorio.Empresarial.Repositorio.Financeiro
                 contexto.Execute(
                     "UPDATE TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS SET X_BOLETO_AGRUPADO = @nao, CD_LANCAMENTO_AGRUPADO = NULL WHERE CD_LANCAMENTO_AGRUPADO = @agrupado",
                     new DataParameter("nao", false), new DataParameter("agrupado", codigoLancamentoAgrupado));
+        }
+
+        /// <summary>The currency's latest rate (the same lookup as BuscaFinanceiroServico.BuscarCotacaoMoeda), or null.</summary>
+        public DadosValorMercos ObterUltimaCotacao(int codigoMoeda)
+        {
+            using (var contexto = new BancoContexto())
+                return new BuscaFinanceiroServico(contexto).BuscarCotacaoMoeda(codigoMoeda);
+        }
+
+        /// <summary>The receivable (TBL_FINANCEIRO_TITULOS_ARECEBER), whose invoice code the settlement copies, or null.</summary>
+        public TituloReceber ObterContasAReceber(int codigoLancamento)
+        {
+            using (var contexto = new BancoContexto())
+                return contexto.GetTable<TituloReceber>().FirstOrDefault(t => t.Codigo == codigoLancamento);
         }
     }
 }

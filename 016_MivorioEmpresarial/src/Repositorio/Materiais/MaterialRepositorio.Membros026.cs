@@ -49,5 +49,27 @@ namespace Mivorio.Empresarial.Repositorio.Materiais
                 contexto.Execute("UPDATE TBL_MATERIAIS_FICHA_TECNICA SET VL_CUSTO = @valor WHERE CD_MATERIAL_FICHA_TECNICA = @material AND CD_TIPO_CUSTO = @reposicao",
                     new DataParameter("valor", valor), new DataParameter("material", codigoMaterial), new DataParameter("reposicao", "4"));
         }
+
+        /// <summary>
+        /// The observations (DS_OBSERVACOES) of the tax-grid items that apply to the order's materials: the grid of each
+        /// material (TBL_MATERIAIS.CD_GRADE_TRIBUTARIA) for the customer's state and classification, each text once, in item
+        /// order, joined with ", "; "" when none applies.
+        /// </summary>
+        public string ObterObservacaoGradeTributaria(int codigoPedido)
+        {
+            using (var contexto = new BancoContexto())
+            {
+                var observacoes = contexto.Query<string>(
+                    "SELECT GI.DS_OBSERVACOES FROM TBL_PEDIDOS_ITENS PI " +
+                    "INNER JOIN TBL_PEDIDOS P ON P.CD_PEDIDO = PI.CD_PEDIDO " +
+                    "INNER JOIN TBL_ENTIDADES E ON E.CD_ENTIDADE = P.CD_CLIENTE " +
+                    "INNER JOIN TBL_ENDERECO_CIDADES C ON C.CD_CIDADE = E.CD_CIDADE " +
+                    "INNER JOIN TBL_MATERIAIS M ON M.CD_MATERIAL = PI.CD_MATERIAL " +
+                    "INNER JOIN TBL_GRADE_TRIBUTARIA_ITENS GI ON GI.CD_GRADE = M.CD_GRADE_TRIBUTARIA AND GI.CD_ESTADO = C.CD_ESTADO AND GI.CD_CLASSIFICACAO = E.CD_CLASSIFICACAO " +
+                    "WHERE PI.CD_PEDIDO = @pedido ORDER BY PI.CD_ITEM",
+                    new DataParameter("pedido", codigoPedido)).ToList();
+                return string.Join(", ", observacoes.Where(o => !string.IsNullOrWhiteSpace(o)).Select(o => o.Trim()).Distinct());
+            }
+        }
     }
 }

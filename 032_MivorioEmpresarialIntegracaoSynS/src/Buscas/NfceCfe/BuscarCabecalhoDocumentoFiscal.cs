@@ -107,22 +107,22 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.NfceCfe
         }
 
         /// <summary>
-        /// Misto and any unlisted value map to Sem_Pagamento.
+        /// Misto and any unlisted value map to SemPagamento.
         /// </summary>
         private TipoPagamento VerificarPagamento(Mivorio.Empresarial.BD.Enumeradores.TipoPagamento tipoPagamento)
         { 
-            TipoPagamento tipo = TipoPagamento.Sem_Pagamento;
+            TipoPagamento tipo = TipoPagamento.SemPagamento;
 
             switch (tipoPagamento)
             {
-                case BD.Enumeradores.TipoPagamento.Avista:
-                    tipo = TipoPagamento.A_Vista;
+                case BD.Enumeradores.TipoPagamento.Vista:
+                    tipo = TipoPagamento.AVista;
                     break;
                 case BD.Enumeradores.TipoPagamento.Prazo:
-                    tipo = TipoPagamento.A_prazo;
+                    tipo = TipoPagamento.APrazo;
                     break;
                 case BD.Enumeradores.TipoPagamento.Misto:
-                    tipo = TipoPagamento.Sem_Pagamento;
+                    tipo = TipoPagamento.SemPagamento;
                     break;
             }
 

@@ -29,7 +29,7 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.NotaEntrada
         {
             return new CentroCusto
             { 
-                CodigoCFOP = new Regex("[^0-9]").Replace(itens.DescricaoCfop, "") + (formaPagamento.TipoPagamento != BD.Enumeradores.TipoPagamento.Avista ? natureza.DescricaoExtensaoContabil : natureza.DescricaoExtensaoContabilVista),
+                CodigoCFOP = new Regex("[^0-9]").Replace(itens.DescricaoCfop, "") + (formaPagamento.TipoPagamento != BD.Enumeradores.TipoPagamento.Vista ? natureza.DescricaoExtensaoContabil : natureza.DescricaoExtensaoContabilVista),
                 CodigoCentroCusto = custosDesdobrados.CodigoCentroCusto,
                 Percentual = custosDesdobrados.NumeroPercentual
             };

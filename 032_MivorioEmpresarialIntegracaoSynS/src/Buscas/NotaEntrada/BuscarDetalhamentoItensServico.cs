@@ -47,7 +47,7 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.NotaEntrada
             DetalhamentoProduto item = new DetalhamentoProduto()
             {
                 Sequencia = itens.Codigo,
-                CodigoCfop = int.Parse(new Regex("[^0-9]").Replace(itens.DescricaoCfop, string.Empty) + (formaPagamento.TipoPagamento != BD.Enumeradores.TipoPagamento.Avista ? natureza.DescricaoExtensaoContabil : natureza.DescricaoExtensaoContabilVista)),
+                CodigoCfop = int.Parse(new Regex("[^0-9]").Replace(itens.DescricaoCfop, string.Empty) + (formaPagamento.TipoPagamento != BD.Enumeradores.TipoPagamento.Vista ? natureza.DescricaoExtensaoContabil : natureza.DescricaoExtensaoContabilVista)),
                 ReferenciaProduto = material.CodigoRefencia,
                 CodigoUnidadeMedida = itens.Unidade,
                 Quantidade = itens.Quantidade,

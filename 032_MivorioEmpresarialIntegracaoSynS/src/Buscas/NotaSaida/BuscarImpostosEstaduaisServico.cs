@@ -35,7 +35,7 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.NotaSaida
                 Sequencia = itens.CodigoItem,
                 CodigoProduto = itens.CodigoMaterial.ToString(),
                 CodigoAntecipacao = (CodigosAntecipacao)natureza.CodigoAntecipacao,
-                CodigoCfop = int.Parse(Regex.Replace(itens.DescricaoCfop, "[^0-9]", "") + (formaPagamento.TipoPagamento == TipoPagamento.AVista ? natureza.DescricaoExtensaoContabilVista : natureza.DescricaoExtensaoContabil)),
+                CodigoCfop = int.Parse(Regex.Replace(itens.DescricaoCfop, "[^0-9]", "") + (formaPagamento.TipoPagamento == TipoPagamento.Vista ? natureza.DescricaoExtensaoContabilVista : natureza.DescricaoExtensaoContabil)),
                 CodigoOperacaoFiscal = (CodigosOperacoes)natureza.CodigoOpercaoFiscal,
                 BaseCalculoIcmsSt = itens.ValorBaseIcmsSt,
                 ValorIcmsSt = itens.ValorIcmsSt,

@@ -34,7 +34,7 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.NotaSaida
             {
                 Sequencia = itens.CodigoItem,
                 CodigoProduto = itens.CodigoMaterial.ToString(),
-                CodigoCfop = int.Parse(new Regex("[^0-9]").Replace(itens.DescricaoCfop + (formaPagamento.TipoPagamento == TipoPagamento.AVista ? natureza.DescricaoExtensaoContabilVista : natureza.DescricaoExtensaoContabil), "")),
+                CodigoCfop = int.Parse(new Regex("[^0-9]").Replace(itens.DescricaoCfop + (formaPagamento.TipoPagamento == TipoPagamento.Vista ? natureza.DescricaoExtensaoContabilVista : natureza.DescricaoExtensaoContabil), "")),
                 ReceitaPisCofins = itens.ValorTotal,
                 BaseCalculoPisCofins = itens.ValorBasePisCofins,
                 Quantidade = itens.Quantidade,
@@ -61,7 +61,7 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.NotaSaida
             {
                 Sequencia = servico.CodigoItem,
                 CodigoProduto = servico.CodigoServico.ToString(),
-                CodigoCfop = int.Parse(new Regex("[^0-9]").Replace(servico.DescricaoCfop + (formaPagamento.TipoPagamento == TipoPagamento.AVista ? natureza.DescricaoExtensaoContabilVista : natureza.DescricaoExtensaoContabil), "")),
+                CodigoCfop = int.Parse(new Regex("[^0-9]").Replace(servico.DescricaoCfop + (formaPagamento.TipoPagamento == TipoPagamento.Vista ? natureza.DescricaoExtensaoContabilVista : natureza.DescricaoExtensaoContabil), "")),
                 ReceitaPisCofins = servico.ValorTotal,
                 BaseCalculoPisCofins = servico.ValorBasePis,
                 Quantidade = servico.Quantidade,

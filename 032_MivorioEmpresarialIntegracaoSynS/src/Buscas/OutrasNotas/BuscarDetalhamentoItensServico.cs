@@ -34,7 +34,7 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.OutrasNotas
             {
                 Sequencia = itens.CodigoItem,
                 CodigoCfop = int.Parse(new Regex(@"[^0-9]").Replace(itens.DescricaoCfop, "") +
-                                       (formaPagamento.TipoPagamento == TipoPagamento.AVista
+                                       (formaPagamento.TipoPagamento == TipoPagamento.Vista
                                            ? natureza.DescricaoExtensaoContabilVista
                                            : natureza.DescricaoExtensaoContabil)),
                 ReferenciaProduto = itens.CodigoProduto.ToString(),

@@ -28,7 +28,7 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.OutrasNotas {
                                            Sequencia            = itens.CodigoItem,
                                            CodigoProduto        = itens.CodigoProduto.ToString(),
                                            CodigoAntecipacao    = (CodigosAntecipacao)natureza.CodigoAntecipacao,
-                                           CodigoCfop           = int.Parse(new Regex("[^0-9]").Replace(itens.DescricaoCfop, "") + (formaPagamento.TipoPagamento != TipoPagamento.AVista? natureza.DescricaoExtensaoContabil: natureza.DescricaoExtensaoContabilVista)),
+                                           CodigoCfop           = int.Parse(new Regex("[^0-9]").Replace(itens.DescricaoCfop, "") + (formaPagamento.TipoPagamento != TipoPagamento.Vista? natureza.DescricaoExtensaoContabil: natureza.DescricaoExtensaoContabilVista)),
                                            CodigoOperacaoFiscal = (CodigosOperacoes)natureza.CodigoOpercaoFiscal,
                                            BaseCalculoIcmsSt    = itens.ValorBaseIcmsSt,
                                            ValorIcmsSt          = itens.ValorIcmsSt

@@ -29,7 +29,7 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.OutrasNotas
                 Sequencia = itens.CodigoItem,
                 CodigoProduto = itens.CodigoProduto.ToString(),
                 CodigoCfop = int.Parse(new Regex(@"[^0-9]").Replace(itens.DescricaoCfop, "") +
-                                       (formaPagamento.TipoPagamento == TipoPagamento.AVista
+                                       (formaPagamento.TipoPagamento == TipoPagamento.Vista
                                            ? cme.DescricaoExtensaoContabilVista
                                            : cme.DescricaoExtensaoContabil)),
                 ReceitaPisCofins = itens.ValorTotal,

@@ -2,60 +2,14 @@ namespace Mivorio.Empresarial.Entities.Faturamento.Enumeradores
 {
     /// <summary>
     /// What a document's payment is, as the screens hand it to PagamentoLancamentoServico; it is written
-    /// to the payment line (NR_TIPO_PAGAMENTO, 1 for a receivable as 026's NF-e import writes it). The
-    /// screens name the receivable and payable kinds in many ways; each name stands for its kind.
+    /// to the payment line (NR_TIPO_PAGAMENTO, 1 for a receivable as 026's NF-e import writes it).
+    /// AVista and APrazo are what the NF-e entry and NFCom import screens hand their cash-register update.
     /// </summary>
     public enum TipoPagamento
     {
         Receber = 1,
-        AReceber = Receber,
-        ContasAReceber = Receber,
-        Contas_Receber = Receber,
-        ReceberAReceber = Receber,
-        Recebimento = Receber,
-        RecebimentoAntecipado = Receber,
-        Receita = Receber,
-        ReceitasEDespesas = Receber,
-        Venda = Receber,
-        Vendas = Receber,
-        VendaMercadoria = Receber,
-        Pedido = Receber,
-        frmPedido = Receber,
-        Orcamento = Receber,
-        OrdemServico = Receber,
-        Servico = Receber,
-        Servicos = Receber,
-        Faturamento = Receber,
-        NotaFaturamento = Receber,
-        NotaFiscal = Receber,
-        NotaFiscalOutrasSaidas = Receber,
-        Lancamento = Receber,
-        LancamentoNota = Receber,
-        PagamentoLancamento = Receber,
-        PagamentosAntecipado = Receber,
-        FormaPagamento = Receber,
-        CondicoesPagamentos = Receber,
-        DadosPagamento = Receber,
-        Pagamento = Receber,
-        MoedaCorrente = Receber,
-        Itau_DiretoEletronico = Receber,
-        Padrao = Receber,
-        Normal = Receber,
-        Outros = Receber,
-        OutrasNotas = Receber,
         AVista = Receber,
-        Avista = Receber,
-        Vista = Receber,
-        Prazo = Receber,
-        Aprazo = Receber,
         APrazo = Receber,
-        PAR = Receber,
-        Comissao = Receber,
         Pagar = 2,
-        APagar = Pagar,
-        Saida = Pagar,
-        SaidaCaixaBanco = Pagar,
-        Entrada = Pagar,
-        EntradaAdiantamento = Pagar,
     }
 }
