@@ -40,7 +40,7 @@ namespace MivorioFormBase.Tests
             var singleton = NotificacaoFormSingleton.Instancia;
             singleton.ExibirNotificacao("primeira", TipoNotificacao.Sucesso, null, 100, 1900, null, null);
             singleton.ExibirNotificacao("segunda", TipoNotificacao.Erro, null, 100, 1900, null, null);
-            singleton.ExibirNotificacao("terceira", TipoNotificacao.Alerta, null, 100, 1900, null, null);
+            singleton.ExibirNotificacao("terceira", TipoNotificacao.Aviso, null, 100, 1900, null, null);
 
             var abertas = Abertas();
             Assert.Equal(new[] { 134, 252, 370 }, abertas.Select(x => x.Top));
@@ -72,7 +72,7 @@ namespace MivorioFormBase.Tests
         {
             int sim = 0, nao = 0, clique = 0;
             var singleton = NotificacaoFormSingleton.Instancia;
-            singleton.ExibirNotificacao("responder?", TipoNotificacao.Pergunta, () => clique++, 0, 1000, () => sim++, () => nao++);
+            singleton.ExibirNotificacao("responder?", TipoNotificacao.AvisoComBotoes, () => clique++, 0, 1000, () => sim++, () => nao++);
             singleton.ExibirNotificacao("de novo?", TipoNotificacao.AvisoComBotoes, () => clique++, 0, 1000, () => sim++, null);
             var abertas = Abertas();
             Assert.True(Campo<Control>(abertas[0], "pBotoes").Visible);

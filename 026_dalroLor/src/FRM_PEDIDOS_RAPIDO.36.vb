@@ -306,7 +306,7 @@ Partial Public Class frm_Pedidos_Rapido
                 .Lancamento = _lancamento,
                 .OrigemPagamento = OrigemPagamento.FaturaPagamento,
                 .CodigoUsuarioLogado = Variaveis.Codigo_Usuario,
-                .Operacao = Enumeradores.OperacaoLancamento.Gravar
+                .Operacao = Enumeradores.OperacaoLancamento.Inclusao
         }
 
         Return _retornoValidacao

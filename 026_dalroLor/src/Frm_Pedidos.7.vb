@@ -545,7 +545,7 @@ Partial Public Class frm_Pedidos
             ' Tax rules, the tax calculation base, the cost centre and SP_TOTAL_PEDIDOS all run
             ' after the record and items are stored, in this order.
             Verifica_Regra_Impostos(Me, lbl_Cod.Text, 3)
-            Call New LancamentoImpostoServico(TipoLancamentoImpostoServico.Produto).GerarBaseCalculoImpostosServicos(TbPedidos.Fields("CD_PEDIDO").Value)
+            Call New LancamentoImpostoServico(TipoLancamentoImpostoServico.Pedido).GerarBaseCalculoImpostosServicos(TbPedidos.Fields("CD_PEDIDO").Value)
 
             Codigo_Pesquisado = lbl_Cod.Text
 

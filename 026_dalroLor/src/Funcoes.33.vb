@@ -245,7 +245,7 @@ Partial Public Module Funcoes
                             Verifica_Regra_Impostos(Formulario, Cod_LancamentoVenda, 1)
                             'Ocorrência: 8527---------------------------------------------------------------------------------------------
                             'Atualizar base de cálculo dos impostos de serviços, após validar os totais
-                            Dim lancamentoImpostoServicoServico As New Mivorio.Empresarial.Servico.RegrasImpostoServico.LancamentoImpostoServico(Mivorio.Empresarial.Enumerador.TipoLancamentoImpostoServico.Faturamento)
+                            Dim lancamentoImpostoServicoServico As New Mivorio.Empresarial.Servico.RegrasImpostoServico.LancamentoImpostoServico(Mivorio.Empresarial.Enumerador.TipoLancamentoImpostoServico.NotaFiscal)
                             lancamentoImpostoServicoServico.GerarBaseCalculoImpostosServicos(Cod_LancamentoVenda)
                             'Fim Ocorrência: 8527-----------------------------------------------------------------------------------------
 

@@ -42,7 +42,7 @@ Partial Public Module Procedures
                                         rs.Fields("CD_ITEM").Value & "," &
                                         rs.Fields("CD_CME").Value & "," &
                                         rs.Fields("CD_SERVICO").Value)
-                            Dim LancamentoImpostoServico As New Mivorio.Empresarial.Servico.RegrasImpostoServico.LancamentoImpostoServico(Mivorio.Empresarial.Enumerador.TipoLancamentoImpostoServico.Faturamento)
+                            Dim LancamentoImpostoServico As New Mivorio.Empresarial.Servico.RegrasImpostoServico.LancamentoImpostoServico(Mivorio.Empresarial.Enumerador.TipoLancamentoImpostoServico.NotaFiscal)
 
                             ' CInt throws for values above the Integer range, and that error is
                             ' discarded like any other.

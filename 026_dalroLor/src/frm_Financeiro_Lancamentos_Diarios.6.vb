@@ -638,7 +638,7 @@ Partial Public Class frm_Financeiro_Lancamentos_Diarios
         ' Only the NaoExiste mode hides the cash-register controls. Every other counting mode
         ' shows all five.
         Select Case configuracao.ModoConferenciaCaixa
-            Case Mivorio.Empresarial.Entities.Financeiro.Enumeradores.ModoConferenciaCaixa.NaoExiste
+            Case Mivorio.Empresarial.Entities.Financeiro.Enumeradores.ModoConferenciaCaixa.NaoUtiliza
                 LabelCaixa.Visible = False
                 txtCaixa.Visible = False
                 lblCaixa.Visible = False

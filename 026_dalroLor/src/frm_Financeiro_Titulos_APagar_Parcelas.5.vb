@@ -332,7 +332,7 @@ Partial Public Class frm_Financeiro_Titulos_APagar_Parcelas
     Private Sub ExibirCampoCaixa()
         Dim financeiroRepositorio As New FinanceiroRepositorio(RepositorioBaseEmpresarial.ObterInstancia)
         Dim configuracaoFinanceiro = financeiroRepositorio.ObterConfiguracao(Variaveis.Codigo_Empresa, Variaveis.Codigo_Filial)
-        Dim visivel = configuracaoFinanceiro.ModoConferenciaCaixa <> ModoConferenciaCaixa.Nenhum
+        Dim visivel = configuracaoFinanceiro.ModoConferenciaCaixa <> ModoConferenciaCaixa.NaoUtiliza
 
         PanelCaixa.Visible = visivel
         LabelCaixa.Visible = visivel

@@ -760,7 +760,7 @@ Partial Public Class frm_Importar_Lancamentos
             Verifica_Regra_Impostos(Me, Cd_Orcamento, 5)
 
             '***********************************************************************************************
-            Dim lancamentoImpostoServico = New Mivorio.Empresarial.Servico.RegrasImpostoServico.LancamentoImpostoServico(Mivorio.Empresarial.Enumerador.TipoLancamentoImpostoServico.EntidadeServico)
+            Dim lancamentoImpostoServico = New Mivorio.Empresarial.Servico.RegrasImpostoServico.LancamentoImpostoServico(Mivorio.Empresarial.Enumerador.TipoLancamentoImpostoServico.Orcamento)
 
             lancamentoImpostoServico.GerarBaseCalculoImpostosServicos(CInt(Cd_Orcamento))
             '***********************************************************************************************

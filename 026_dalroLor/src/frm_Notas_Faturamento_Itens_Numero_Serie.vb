@@ -657,7 +657,7 @@ Public Class frm_Notas_Faturamento_Itens_Numero_Serie
 
             st_Status.Text = "Pronto."
 
-            _ehArmamento = _materialRepositorio.BuscarMaterial(CLng(ed_Produto.Text))?.ControleArmamento = Mivorio.Empresarial.Entities.Materiais.TipoControleArmamento.Armamento
+            _ehArmamento = _materialRepositorio.BuscarMaterial(CLng(ed_Produto.Text))?.ControleArmamento = Mivorio.Empresarial.Entities.Materiais.TipoControleArmamento.Arma
 
         Catch ex As Exception
             Call Trata_Erros(ex.Message &

@@ -510,7 +510,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
             End If
             TbNota_Faturamento_Servicos_Pesquisa = Nothing
 
-            Dim baseCalculo As New Mivorio.Empresarial.Servico.RegrasImpostoServico.LancamentoImpostoServico(Mivorio.Empresarial.Enumerador.TipoLancamentoImpostoServico.NotaFaturamento)
+            Dim baseCalculo As New Mivorio.Empresarial.Servico.RegrasImpostoServico.LancamentoImpostoServico(Mivorio.Empresarial.Enumerador.TipoLancamentoImpostoServico.NotaFiscal)
             baseCalculo.GerarBaseCalculoImpostosServicos(lbl_Cod.Text)
 
             ' The X_FATURA flag on the series chooses the layout that includes the invoice part.

@@ -288,7 +288,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
                 TbNotaFaturamento.Update()
 
                 ' The tax base must be generated before the header totals are calculated.
-                Dim lancamentoImposto = New LancamentoImpostoServico(TipoLancamentoImpostoServico.Fatura)
+                Dim lancamentoImposto = New LancamentoImpostoServico(TipoLancamentoImpostoServico.NotaFiscal)
                 lancamentoImposto.GerarBaseCalculoImpostosServicos(CInt(TbNotaFaturamento.Fields("CD_LANCAMENTO").LongValue(0)))
 
                 ' The header totals are calculated after the tax base is generated above.

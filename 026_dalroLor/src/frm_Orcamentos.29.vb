@@ -164,7 +164,7 @@ Partial Public Class frm_Orcamentos
            .Lancamento = orcamento,
            .OrigemPagamento = Mivorio.Empresarial.Entities.Faturamento.OrigemPagamento.Orcamento,
            .CodigoUsuarioLogado = Codigo_Usuario,
-           .Operacao = Mivorio.Empresarial.Entities.Faturamento.Enumeradores.OperacaoLancamento.OperacaoIncluir
+           .Operacao = Mivorio.Empresarial.Entities.Faturamento.Enumeradores.OperacaoLancamento.Inclusao
         }
     End Function
 

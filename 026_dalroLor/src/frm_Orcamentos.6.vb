@@ -516,7 +516,7 @@ Partial Public Class frm_Orcamentos
             '--Verificar Regra de Impostos
             Funcoes.Verifica_Regra_Impostos(Me, TbOrcamentos.Fields("CD_ORCAMENTO").Value, 5)
 
-            Dim lancamentoImposto = New Mivorio.Empresarial.Servico.RegrasImpostoServico.LancamentoImpostoServico(Mivorio.Empresarial.Enumerador.TipoLancamentoImpostoServico.TBL_ORCAMENTOS_ITENS)
+            Dim lancamentoImposto = New Mivorio.Empresarial.Servico.RegrasImpostoServico.LancamentoImpostoServico(Mivorio.Empresarial.Enumerador.TipoLancamentoImpostoServico.Orcamento)
             lancamentoImposto.GerarBaseCalculoImpostosServicos(TbOrcamentos.Fields("CD_ORCAMENTO").Value)
 
             ' Freight is recalculated only when an already stored type was changed.

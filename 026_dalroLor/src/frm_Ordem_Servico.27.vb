@@ -420,7 +420,7 @@ Partial Public Class frm_Ordem_Servico
             .Lancamento = ordemServico,
             .OrigemPagamento = OrigemPagamento.OrdemServico,
             .CodigoUsuarioLogado = Codigo_Usuario,
-            .Operacao = OperacaoLancamento.Incluir
+            .Operacao = OperacaoLancamento.Inclusao
         }
     End Function
 

@@ -53,7 +53,7 @@ Partial Public Class frm_Outras_Notas_Itens
 
             ' The product counts as controlled if either arms control or serial-number control is
             ' on.
-            Return material.ControleArmamento = TipoControleArmamento.SIM OrElse
+            Return material.ControleArmamento = TipoControleArmamento.Arma OrElse
                     material.UsarControleNumeroSerie
 
         Catch ex As Exception

@@ -728,7 +728,7 @@ Partial Public Class frm_Pedidos_Balcao
             ' Runs after the service rows exist under Codigo_Pesquisado and before
             ' SP_TOTAL_PEDIDOS, so the totals are computed after the service tax bases are
             ' regenerated.
-            Dim lancamentoImpostoServico As New Mivorio.Empresarial.Servico.RegrasImpostoServico.LancamentoImpostoServico(Mivorio.Empresarial.Enumerador.TipoLancamentoImpostoServico.Servico)
+            Dim lancamentoImpostoServico As New Mivorio.Empresarial.Servico.RegrasImpostoServico.LancamentoImpostoServico(Mivorio.Empresarial.Enumerador.TipoLancamentoImpostoServico.Pedido)
             lancamentoImpostoServico.GerarBaseCalculoImpostosServicos(Codigo_Pesquisado)
 
             frm_Principal.st_Status.Text = "Aguarde... Atualizando Totais."

@@ -731,7 +731,7 @@ Partial Public Class frm_Pedidos_Balcao
 
             ' The service tax base is regenerated for the whole order, not only for the line just
             ' saved.
-            Call New LancamentoImpostoServico(TipoLancamentoImpostoServico.TabelaPedido).GerarBaseCalculoImpostosServicos(CInt(lbl_Cod.Text))
+            Call New LancamentoImpostoServico(TipoLancamentoImpostoServico.Pedido).GerarBaseCalculoImpostosServicos(CInt(lbl_Cod.Text))
 
 
             If controlarLiberacaoDesconto Then

@@ -680,7 +680,7 @@ Partial Public Class frm_Pedidos_Balcao
 
             Call Funcoes.Verifica_Regra_Impostos(Me, Num_Fatura, 1)
 
-            Call New LancamentoImpostoServico(Mivorio.Empresarial.Enumerador.TipoLancamentoImpostoServico.VendaNotaFiscal).GerarBaseCalculoImpostosServicos(Num_Fatura)
+            Call New LancamentoImpostoServico(Mivorio.Empresarial.Enumerador.TipoLancamentoImpostoServico.NotaFiscal).GerarBaseCalculoImpostosServicos(Num_Fatura)
 
             _reformaTributariaServico.CalcularTotaisCabecalho("TBL_NOTAS_FATURAMENTO", Num_Fatura, txt_Cliente.Text)
 

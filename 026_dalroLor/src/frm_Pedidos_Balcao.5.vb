@@ -414,7 +414,7 @@ Partial Public Class frm_Pedidos_Balcao
                 txt_Codigo.Text = lbl_Cod.Text
             End If
 
-            Dim lancamento = New LancamentoImpostoServico(TipoLancamentoImpostoServico.Pedidos)
+            Dim lancamento = New LancamentoImpostoServico(TipoLancamentoImpostoServico.Pedido)
             lancamento.GerarBaseCalculoImpostosServicos(CInt(lbl_Cod.Text))
 
             'ED182-308 Caso não atualize os dados do FCP pelo OnFinalize

@@ -15,7 +15,7 @@ Partial Public Class frm_Pedidos_Itens
 
             Dim material As Material = _materialRepositorio.BuscarMaterial(codigoMaterial)
 
-            Return material.ControleArmamento = TipoControleArmamento.SIM OrElse material.UsarControleNumeroSerie
+            Return material.ControleArmamento = TipoControleArmamento.Arma OrElse material.UsarControleNumeroSerie
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine &
                              "Natureza Do Evento: " & MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)

@@ -209,7 +209,7 @@ Partial Class frm_Pedidos_Rapido
 
             ' Service tax bases are generated last, once totals and rules are in place on the new
             ' order.
-            Call New Mivorio.Empresarial.Servico.RegrasImpostoServico.LancamentoImpostoServico(Mivorio.Empresarial.Enumerador.TipoLancamentoImpostoServico.frmPedido).GerarBaseCalculoImpostosServicos(CInt(Codigo_Pesquisado))
+            Call New Mivorio.Empresarial.Servico.RegrasImpostoServico.LancamentoImpostoServico(Mivorio.Empresarial.Enumerador.TipoLancamentoImpostoServico.Pedido).GerarBaseCalculoImpostosServicos(CInt(Codigo_Pesquisado))
 
             MsgBox("Cópia Efetuada com Sucesso!", 64, My.Application.Info.Title)
 

@@ -169,7 +169,7 @@ Partial Public Class frm_Pre_Venda
                     .Lancamento = lanc,
                     .OrigemPagamento = TalneTix.Entities.Faturamento.OrigemPagamento.PreVenda,
                     .CodigoUsuarioLogado = Variaveis.Codigo_Usuario,
-                    .Operacao = TalneTix.Entities.Faturamento.Enumeradores.OperacaoLancamento.Incluir
+                    .Operacao = TalneTix.Entities.Faturamento.Enumeradores.OperacaoLancamento.Inclusao
                 }
 
         Return objetoRetorno

@@ -255,7 +255,7 @@ Partial Public Class frm_Pre_Venda_Simplificado
             .Lancamento = prevenda,
             .OrigemPagamento = Mivorio.Empresarial.Entities.Faturamento.OrigemPagamento.FaturamentoPreVendaSimplificado,
             .CodigoUsuarioLogado = Variaveis.Codigo_Usuario,
-            .Operacao = Mivorio.Empresarial.Entities.Faturamento.Enumeradores.OperacaoLancamento.Insercao
+            .Operacao = Mivorio.Empresarial.Entities.Faturamento.Enumeradores.OperacaoLancamento.Inclusao
         }
     End Function
 

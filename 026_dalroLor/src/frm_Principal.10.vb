@@ -364,7 +364,7 @@ Partial Class frm_Principal
                     ' The IBPT warning appears only when DT_FIM parses to a real date that is
                     ' already past.
                     If Not String.IsNullOrWhiteSpace(dtFim) AndAlso Date.TryParse(dtFim, dataFim) AndAlso dataFim > Date.MinValue AndAlso dataFim < Date.Now Then
-                        ChamarNotificacao(String.Format("Período de vigência das {0} Alíquotas do IBPT Vencido.", vbCrLf), TipoNotificacao.Alerta, Nothing, Nothing)
+                        ChamarNotificacao(String.Format("Período de vigência das {0} Alíquotas do IBPT Vencido.", vbCrLf), TipoNotificacao.Aviso, Nothing, Nothing)
                     End If
                 Catch ex As Exception
 
@@ -378,7 +378,7 @@ Partial Class frm_Principal
                 ' days and more, no notice is shown.
                 Dim diasSemAtualizacao As Long = DateDiff(DateInterval.Day, dataAtualizacao, Busca_DataHora_Servidor(4))
                 If diasSemAtualizacao >= 45 AndAlso diasSemAtualizacao < 60 Then
-                    ChamarNotificacao("O Mivorio Empresarial em seu servidor está há mais de 45 dias sem atualização.", TipoNotificacao.Alerta, Nothing, Nothing)
+                    ChamarNotificacao("O Mivorio Empresarial em seu servidor está há mais de 45 dias sem atualização.", TipoNotificacao.Aviso, Nothing, Nothing)
                 ElseIf diasSemAtualizacao >= 60 AndAlso diasSemAtualizacao < 75 Then
                     ChamarNotificacao("O Mivorio Empresarial em seu servidor está há mais de 60 dias sem atualização.", TipoNotificacao.Erro, Nothing, Nothing)
                 End If

@@ -309,7 +309,7 @@ Partial Public Class frm_Principal
             ' Non-Express versions never get a size notice, because the message is only set inside
             ' the Express branch.
             If Not String.IsNullOrEmpty(mensagemNotificacao) Then
-                ChamarNotificacao(mensagemNotificacao, Empresarial.Entities.NotificacaoForm.TipoNotificacao.Alerta, Nothing, Nothing)
+                ChamarNotificacao(mensagemNotificacao, Empresarial.Entities.NotificacaoForm.TipoNotificacao.Aviso, Nothing, Nothing)
             End If
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
@@ -334,12 +334,12 @@ Partial Public Class frm_Principal
 
             If Not IsNothing(_npsServico.BuscarNpsDisponivel()) Then
                 ChamarNotificacao("Há uma pesquisa pra você, deseja responder?",
-                                  Empresarial.Entities.NotificacaoForm.TipoNotificacao.Pergunta,
+                                  Empresarial.Entities.NotificacaoForm.TipoNotificacao.AvisoComBotoes,
                                   Sub() ExecutarNotificacaoNps(npsApi),
                                   Nothing)
             End If
         Catch ex As IntegracaoNps.Api.ApiExcecao
-            ChamarNotificacao(ex.Message, Empresarial.Entities.NotificacaoForm.TipoNotificacao.Alerta, Nothing, Nothing)
+            ChamarNotificacao(ex.Message, Empresarial.Entities.NotificacaoForm.TipoNotificacao.Aviso, Nothing, Nothing)
         End Try
     End Sub
 

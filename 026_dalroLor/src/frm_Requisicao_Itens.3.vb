@@ -344,7 +344,7 @@ Partial Public Class frm_Requisicao_Itens
 
             Dim material = MaterialRepositorio.BuscarMaterial(CLng(codigoMaterial))
 
-            ValidarProdutoControleArmamento = material.ControleArmamento = TipoControleArmamento.Sim OrElse material.UsarControleNumeroSerie
+            ValidarProdutoControleArmamento = material.ControleArmamento = TipoControleArmamento.Arma OrElse material.UsarControleNumeroSerie
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza Do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try

@@ -40,7 +40,7 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos
                     on (long?)outrasNotas.Codigo equals synLog.CodigoLancamento into synLogJoin
                 from synLogIntegracaoLeft in synLogJoin.DefaultIfEmpty()
                 where filtros.ReintegrarLancamentos || synLogIntegracaoLeft == null || !synLogIntegracaoLeft.IdIntegracaoSyn.HasValue
-                where tipoDocumento.CodigoOperacao == 1 && (outrasNotas.Status != EStatusLancamento.CANCELADO)
+                where tipoDocumento.CodigoOperacao == 1 && (outrasNotas.Status != EStatusLancamento.Cancelado)
                 select outrasNotas).ToList();
         }
 

@@ -100,7 +100,7 @@ namespace MivorioEmpresarialIntegracaoSynS.Tests
                 var enviados = _banco.Servidor.Recebidos.Count;
 
                 var segunda = new DuplicataApagarServico(contexto, BancoSynFixture.DadosErp(), 1, ("Duplicatas a pagar", "TBL_FINANCEIRO_TITULOS_APAGAR")).Integrar(Filtros(), "Duplicatas a pagar");
-                Assert.Equal(StatusRequisicao.Erro, segunda.Status);
+                Assert.Equal(StatusRequisicao.Falha, segunda.Status);
                 Assert.Equal(0, segunda.Integracoes);
                 Assert.Equal("Não existe registros para integrar no menu: Duplicatas a pagar (01/03/2024)", segunda.Mensagem);
                 Assert.Equal(enviados, _banco.Servidor.Recebidos.Count);
@@ -467,7 +467,7 @@ namespace MivorioEmpresarialIntegracaoSynS.Tests
                 Assert.Equal((int)TipoServico.NotasEntrada, _banco.Servidor.Recebidos.Last().GrupoLayout);
 
                 // Integrated once, the note is left out of the next run.
-                Assert.Equal(StatusRequisicao.Erro, new OutrasNotasEntradaServico(contexto, BancoSynFixture.DadosErp(), 1, ("Outras entradas", "TBL_NOTAS_EMITIDAS")).Integrar(Filtros(), "Outras entradas").Status);
+                Assert.Equal(StatusRequisicao.Falha, new OutrasNotasEntradaServico(contexto, BancoSynFixture.DadosErp(), 1, ("Outras entradas", "TBL_NOTAS_EMITIDAS")).Integrar(Filtros(), "Outras entradas").Status);
             }
         }
     }

@@ -1,13 +1,11 @@
 namespace Mivorio.GeradorArquivoTexto
 {
     /// <summary>
-    /// Side of a field on which CaracterPad fills it up to its width. The layouts write the left
-    /// side both as Esquerda and as Esquerdo; both name the same side.
+    /// Side of a field on which CaracterPad fills it up to its width.
     /// </summary>
     public enum LadoPad
     {
         Direita = 0,
-        Esquerda = 1,
-        Esquerdo = Esquerda
+        Esquerda = 1
     }
 }

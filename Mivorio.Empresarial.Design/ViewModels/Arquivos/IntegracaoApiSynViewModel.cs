@@ -159,7 +159,7 @@ namespace Mivorio.Empresarial.Design.ViewModels.Arquivos
             }
             catch (Exception ex)
             {
-                return new LogIntegracao { Status = StatusRequisicao.Erro, Mensagem = $"{rotulo}: {ex.Message}" };
+                return new LogIntegracao { Status = StatusRequisicao.Falha, Mensagem = $"{rotulo}: {ex.Message}" };
             }
         }
 

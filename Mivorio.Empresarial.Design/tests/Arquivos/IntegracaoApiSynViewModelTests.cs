@@ -98,7 +98,7 @@ namespace Mivorio.Empresarial.Design.Tests.Arquivos
 
             // Sent once, the bill is left out of the next run, unless the screen asks to send it again.
             await vm.Integrar();
-            Assert.Equal(StatusRequisicao.Erro, Assert.Single(vm.Logs).Status);
+            Assert.Equal(StatusRequisicao.Falha, Assert.Single(vm.Logs).Status);
             Assert.Single(_servidor.Recebidos);
 
             vm.ReintegrarLancamentos = true;
@@ -118,9 +118,9 @@ namespace Mivorio.Empresarial.Design.Tests.Arquivos
             await vm.Integrar();
 
             Assert.Equal(2, vm.Logs.Count);
-            Assert.Equal(StatusRequisicao.Erro, vm.Logs[0].Status);
+            Assert.Equal(StatusRequisicao.Falha, vm.Logs[0].Status);
             Assert.StartsWith("Duplicatas a pagar: ", vm.Logs[0].Mensagem);
-            Assert.Equal(StatusRequisicao.Erro, vm.Logs[1].Status);
+            Assert.Equal(StatusRequisicao.Falha, vm.Logs[1].Status);
             Assert.Equal("Não existe registros para integrar no menu: Duplicatas a receber (01/03/2024)", vm.Logs[1].Mensagem);
             Assert.Empty(_servidor.Recebidos);
             using (var contexto = NovoContexto())

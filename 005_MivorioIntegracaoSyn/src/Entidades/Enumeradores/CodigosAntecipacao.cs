@@ -48,8 +48,7 @@ namespace Mivorio.IntegracaoSyn.Entidades.Enumeradores
     public enum StatusRequisicao
     {
         Falha = 0,
-        Sucesso = 1,
-        Erro = Falha
+        Sucesso = 1
     }
 
     /// <summary>
@@ -133,8 +132,7 @@ namespace Mivorio.IntegracaoSyn.Entidades.Enumeradores
     public enum TipoImposto
     {
         Icms = 1,
-        Iss = 2,
-        Normal = Icms, Imposto = Icms, SAIDA_ENTRADA = Icms, Fatura = Icms, ISS = Iss, ImpostoRetido = Iss, RetidoSt = Iss, Aberto = Iss
+        Iss = 2
     }
 
     public enum TipoInscricaoFederal

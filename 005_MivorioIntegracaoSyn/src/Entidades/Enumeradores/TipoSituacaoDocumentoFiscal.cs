@@ -15,8 +15,6 @@ namespace Mivorio.IntegracaoSyn.Entidades.Enumeradores
         DocumentoFiscalComplementar = 6,
         DocumentoFiscalComplementarExtemporâneo = 7,
         DocumentoFiscalEmitidoComBaseEmRegimeEspecialOuNormaEspecífica = 8,
-        Normal = DocumentoRegular, Integro = DocumentoRegular, Outros = DocumentoRegular, TOTAL = DocumentoRegular, EmitidoAnteriormente = DocumentoRegular,
-        Cancelado = DocumentoCancelado, CANCELADA = DocumentoCancelado, Denegado = NfeDenegada, DENEGADA = NfeDenegada, Inutilizado = NfeDenegada,
 
     }
 }

@@ -1,4 +1,3 @@
-using System;
 using LinqToDB.Mapping;
 
 namespace Mivorio.Empresarial.BD.Tabelas

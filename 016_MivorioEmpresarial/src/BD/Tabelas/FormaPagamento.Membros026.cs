@@ -1,12 +1,15 @@
-using System;
 using LinqToDB.Mapping;
 
 namespace Mivorio.Empresarial.BD.Tabelas
 {
-    /// <summary>How the term moves instalments falling on a weekend (TBL_FINANCEIRO_FORMAS_PAGAMENTO.NR_METODO_TITULOS_VENCIDO_FIM_SEMANA).</summary>
+    /// <summary>The payment term's columns 026's screens read (its own SQL on TBL_FINANCEIRO_FORMAS_PAGAMENTO).</summary>
     public partial class FormaPagamento
     {
         [Column("NR_METODO_TITULOS_VENCIDO_FIM_SEMANA")]
         public int? MetodoTituloVencidoFimSemana { get; set; }
+
+        /// <summary>Whether the instalments are detailed in the NF-e XML (X_DETALHAR_PARCELAS_XML_NFE).</summary>
+        [Column("X_DETALHAR_PARCELAS_XML_NFE")]
+        public bool DetalharParcelasXmlNfe { get; set; }
     }
 }

@@ -23,8 +23,5 @@ namespace Mivorio.Empresarial.BD.Tabelas
 
         [Column("DT_ATUALIZACAO")]
         public DateTime? DataAtualizacao { get; set; }
-
-        [Column("DT_ENTRADA")]
-        public DateTime? DataEntrada { get; set; }
     }
 }

@@ -1,4 +1,3 @@
-using System;
 using LinqToDB.Mapping;
 
 namespace Mivorio.Empresarial.BD.Tabelas
@@ -9,16 +8,7 @@ namespace Mivorio.Empresarial.BD.Tabelas
         [Column("CD_TIPO_DEVOLUCAO")]
         public int? CodigoTipoDevolucao { get; set; }
 
-        [Column("X_SOMA_FRETE_ADIANTAMENTO")]
-        public bool SomarFreteAdiantamento { get; set; }
-
-        [Column("X_TRANSFERENCIA")]
-        public bool Transferencia { get; set; }
-
         [Column("DS_TIPODOCUMENTO")]
         public string DescricaoDocumento { get; set; }
-
-        [Column("X_ATIVO")]
-        public bool Ativo { get; set; }
     }
 }

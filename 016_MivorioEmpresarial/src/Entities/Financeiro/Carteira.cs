@@ -5,5 +5,8 @@ namespace Mivorio.Empresarial.Entities.Financeiro
     {
         public int Codigo { get; set; }
         public string Descricao { get; set; }
+
+        /// <summary>Whether the wallet shows the cash opening and closing (TBL_FINANCEIRO_CARTEIRA.X_EXIBIR_ABERTURA_FECHAMENTO_CAIXA).</summary>
+        public bool ExibirAberturaFechamentoCaixa { get; set; }
     }
 }

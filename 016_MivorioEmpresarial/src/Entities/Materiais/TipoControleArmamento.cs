@@ -2,15 +2,12 @@ namespace Mivorio.Empresarial.Entities.Materiais
 {
     /// <summary>
     /// Whether a material is a controlled weapon or ammunition (TBL_MATERIAIS.CD_CONTROLE_ARMAMENTO:
-    /// 0 none, 1 weapon, 2 ammunition, as the screens' "Arma"/"Munição" filters read it). The callers
-    /// also name the weapon Armamento and Sim.
+    /// 0 none, 1 weapon, 2 ammunition, as the screens' "Arma"/"Munição" filters read it).
     /// </summary>
     public enum TipoControleArmamento
     {
         Nao = 0,
         Arma = 1,
-        Armamento = Arma,
-        Sim = Arma,
         Municao = 2,
     }
 }

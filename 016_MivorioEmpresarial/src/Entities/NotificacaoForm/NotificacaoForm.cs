@@ -7,8 +7,7 @@ namespace Mivorio.Empresarial.Entities
     public static class NotificacaoForm
     {
         /// <summary>
-        /// The kinds the notice form draws, and the names the main screen calls them by:
-        /// Informacao is a Sucesso notice, Alerta an Aviso, Pergunta an AvisoComBotoes (Yes/No).
+        /// The kinds the notice form draws; the main screen also calls a Sucesso notice Informacao.
         /// </summary>
         public enum TipoNotificacao
         {
@@ -17,9 +16,7 @@ namespace Mivorio.Empresarial.Entities
             AvisoChat,
             Erro,
             AvisoComBotoes,
-            Informacao = Sucesso,
-            Alerta = Aviso,
-            Pergunta = AvisoComBotoes
+            Informacao = Sucesso
         }
     }
 }

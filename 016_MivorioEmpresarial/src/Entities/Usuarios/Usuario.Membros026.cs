@@ -1,4 +1,3 @@
-using System;
 using LinqToDB.Mapping;
 
 namespace Mivorio.Empresarial.Entities.Usuarios
@@ -18,11 +17,7 @@ namespace Mivorio.Empresarial.Entities.Usuarios
         [Column("X_COMISSAO_ORCAMENTO")]
         public bool ComissaoOrcamento { get; set; }
 
-        [Column("X_CONTROLA_IMPRESSAO_REQUISICAO")]
-        public bool xControlaImpressaoRequisicao { get; set; }
 
-        [Column("X_CONTROLA_REIMPRESSAO_REQUISICAO")]
-        public bool xControlaReimpressaoRequisicao { get; set; }
 
         [Column("X_EXIBIR_MARGEM_ORCAMENTOS")]
         public bool ExibirMargemOrcamentos { get; set; }
@@ -32,8 +27,5 @@ namespace Mivorio.Empresarial.Entities.Usuarios
 
         [Column("X_PERMITE_VISUALIZAR_LANCAMENTOS_OUTROS_USUARIOS")]
         public bool VisualizarLancamentosFinanceirosOutrosUsuarios { get; set; }
-
-        [Column("VL_ORDEM_COMPRA")]
-        public decimal? ValorOrdemCompra { get; set; }
     }
 }

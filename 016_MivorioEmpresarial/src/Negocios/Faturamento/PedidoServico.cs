@@ -34,7 +34,7 @@ namespace Mivorio.Empresarial.Negocios.Faturamento
         {
             return _contexto.Consultar<Pedido>(
                 "SELECT CD_PEDIDO AS Codigo, CD_EMPRESA AS CodigoEmpresa, CD_FILIAL AS CodigoFilial, CD_ENTIDADE AS CodigoEntidade, " +
-                "CD_FORMA_PAGAMENTO AS CodigoFormaPagamento, NR_QUANTIDADE AS NumeroQuantidade FROM TBL_PEDIDOS WHERE CD_PEDIDO = @pedido",
+                "CD_FORMA_PAGAMENTO AS CodigoFormaPagamento, NR_QUANTIDADE AS NumeroQuantidade, NR_ORDEM_COMPRA AS NumeroOrdemCompra FROM TBL_PEDIDOS WHERE CD_PEDIDO = @pedido",
                 new DataParameter("pedido", codigoPedido)).FirstOrDefault();
         }
 

@@ -54,7 +54,7 @@ namespace Mivorio.Empresarial.Repositorio.Financeiro
         public Carteira ObterCarteira(int codigoCarteira)
         {
             using (var contexto = new BancoContexto())
-                return contexto.Query<Carteira>("SELECT CD_CARTEIRA AS Codigo, DS_CARTEIRA AS Descricao FROM TBL_FINANCEIRO_CARTEIRA WHERE CD_CARTEIRA = @codigo",
+                return contexto.Query<Carteira>("SELECT CD_CARTEIRA AS Codigo, DS_CARTEIRA AS Descricao, X_EXIBIR_ABERTURA_FECHAMENTO_CAIXA AS ExibirAberturaFechamentoCaixa FROM TBL_FINANCEIRO_CARTEIRA WHERE CD_CARTEIRA = @codigo",
                     new DataParameter("codigo", codigoCarteira)).FirstOrDefault();
         }
 

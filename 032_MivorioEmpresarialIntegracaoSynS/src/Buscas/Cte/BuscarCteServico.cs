@@ -74,13 +74,13 @@ public class BuscarCteServico
     private TipoSituacaoDocumentoFiscal VerificarSituacaoDocumento(EStatusLancamento status, int statusNfe)
     {
         List<int> codigosDeCancelamento = new() { 110, 205, 301, 303 };
-        var retorno = TipoSituacaoDocumentoFiscal.EmitidoAnteriormente;
+        var retorno = TipoSituacaoDocumentoFiscal.DocumentoRegular;
         if (status == EStatusLancamento.Finalizado)
-            retorno = TipoSituacaoDocumentoFiscal.EmitidoAnteriormente;
+            retorno = TipoSituacaoDocumentoFiscal.DocumentoRegular;
         else if (status == EStatusLancamento.Cancelado && !codigosDeCancelamento.Contains(statusNfe))
-            retorno = TipoSituacaoDocumentoFiscal.Cancelado;
+            retorno = TipoSituacaoDocumentoFiscal.DocumentoCancelado;
         else if (status == EStatusLancamento.Cancelado && codigosDeCancelamento.Contains(statusNfe))
-            retorno = TipoSituacaoDocumentoFiscal.Denegado;
+            retorno = TipoSituacaoDocumentoFiscal.NfeDenegada;
         return retorno;
     }
 

@@ -34,7 +34,7 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.Cte
             return new ImpostoCfop
             {
                 Natureza = int.Parse(new Regex("[^0-9]").Replace(cteLancamento.DescricaoCfop, "")),
-                TipoImposto = serie.Especie.ToUpper() == "CT" || serie.Especie.ToUpper() == "CTE" ? TipoImposto.Fatura : TipoImposto.Aberto,
+                TipoImposto = serie.Especie.ToUpper() == "CT" || serie.Especie.ToUpper() == "CTE" ? TipoImposto.Icms : TipoImposto.Iss,
                 ValorContabilImposto = cteLancamento.ValorTotal,
                 BaseCalculoImposto = cteLancamento.ValorBaseIcms,
                 AliquotaImposto = cteLancamento.AliquotaICMS,

@@ -88,19 +88,19 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.NfceCfe
             var statusLancamento = (EStatusLancamento)status;
             // Return codes treated as denial of the NF-e.
             var notasDenegadas = new List<int>() { 110, 205, 301, 303 };
-            var situacaoDocumentoFiscal = TipoSituacaoDocumentoFiscal.TOTAL;
+            var situacaoDocumentoFiscal = TipoSituacaoDocumentoFiscal.DocumentoRegular;
 
             if (statusLancamento == EStatusLancamento.Finalizado)
             {
-                situacaoDocumentoFiscal = TipoSituacaoDocumentoFiscal.TOTAL;
+                situacaoDocumentoFiscal = TipoSituacaoDocumentoFiscal.DocumentoRegular;
             }
             else if (statusLancamento == EStatusLancamento.Cancelado && !notasDenegadas.Contains(statusNfe))
             {
-                situacaoDocumentoFiscal = TipoSituacaoDocumentoFiscal.CANCELADA;
+                situacaoDocumentoFiscal = TipoSituacaoDocumentoFiscal.DocumentoCancelado;
             }
             else if (statusLancamento == EStatusLancamento.Cancelado && notasDenegadas.Contains(statusNfe))
             {
-                situacaoDocumentoFiscal = TipoSituacaoDocumentoFiscal.DENEGADA;
+                situacaoDocumentoFiscal = TipoSituacaoDocumentoFiscal.NfeDenegada;
             }
 
             return situacaoDocumentoFiscal;

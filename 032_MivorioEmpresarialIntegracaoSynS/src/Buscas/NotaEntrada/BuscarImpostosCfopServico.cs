@@ -32,7 +32,7 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.NotaEntrada
                 ValorContabilImposto = CalcularValorContabilNotaCompra(nota, item, entidade, retido, itensValidos),
                 Natureza = int.Parse(System.Text.RegularExpressions.Regex.Replace(item.DescricaoCfop, "[^0-9]", "") + (formaPagamento.TipoPagamento != TipoPagamento.Vista ? natureza.DescricaoExtensaoContabil : natureza.DescricaoExtensaoContabilVista)),
                 // DESCRIÇÃO CAMPO 2
-                TipoImposto = nota.Especie.ToUpper() == "NFS" || nota.Especie.ToUpper() == "NFSE" ? TipoImposto.RetidoSt : TipoImposto.Normal,
+                TipoImposto = nota.Especie.ToUpper() == "NFS" || nota.Especie.ToUpper() == "NFSE" ? TipoImposto.Iss : TipoImposto.Icms,
                 // DESCRIÇÃO CAMPO 3 e 5
                 BaseCalculoImposto = nota.Especie.ToUpper() == "NFS" || nota.Especie.ToUpper() == "NFSE" ? (retido != null ? retido.ValorBaseCalculoIssQn : 0.00m) : item.ValorBaseIcms,
                 // DESCRIÇÃO CAMPO 4 FAZENDO OUTRO CALCULO QUANDO A NOTA FOR NFS

@@ -63,7 +63,7 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.NotaEntrada
                 EminenteDocumentoFiscal = "T",
                 FinalidadeOperacao = entidadeClassificacao != null && entidadeClassificacao.Codigo > 0 ? entidadeClassificacao.NumeroClassificacao : 0,
                 MeioPagamento = formaPagamento.NumeroFormaPagamentoNfe, //INTEGRADO COM A TABELA FORMAAPGAMENTO
-                CodigoSituacaoDocumentoFiscal = nota.Status == EStatusLancamento.Cancelado ? TipoSituacaoDocumentoFiscal.Cancelado : TipoSituacaoDocumentoFiscal.Normal,
+                CodigoSituacaoDocumentoFiscal = nota.Status == EStatusLancamento.Cancelado ? TipoSituacaoDocumentoFiscal.DocumentoCancelado : TipoSituacaoDocumentoFiscal.DocumentoRegular,
                 Cancelado = nota.Status == EStatusLancamento.Cancelado,
                 CodigoRaisOrigem = cidadeOrigem.CodigoRais,
                 CodigoRaisDestino = cidadeDestino.CodigoRais,

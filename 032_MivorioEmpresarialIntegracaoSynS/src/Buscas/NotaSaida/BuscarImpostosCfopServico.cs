@@ -23,7 +23,7 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.NotaSaida
             return new ImpostoCfop()
             {
                 Natureza = int.Parse(new Regex(@"[^0-9]").Replace(itens.DescricaoCfop + natureza.DescricaoExtensaoContabil, "")),
-                TipoImposto =  TipoImposto.SAIDA_ENTRADA
+                TipoImposto =  TipoImposto.Icms
                 ,
 
                 ValorContabilImposto = CalcularValorContabilNotaVenda(nota, itens,itensValidos,servicosValidos, natureza.CreditaIcmsSt || empresa.RamoAtividade == Entities.Empresa.Enum.RamoAtividade.SetorPublico),
@@ -45,7 +45,7 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.NotaSaida
             return new ImpostoCfop()
             {
                 Natureza = int.Parse(new Regex(@"[^0-9]").Replace(servico.DescricaoCfop + natureza.DescricaoExtensaoContabil, "")),
-                TipoImposto = TipoImposto.ISS,
+                TipoImposto = TipoImposto.Iss,
                 ValorContabilImposto = CalcularValorContabilNotaVenda(nota, servico,entidade,itensValidos,servicosValidos),
                 BaseCalculoImposto = servico?.ValorBaseCalculoIss,
                 AliquotaImposto = servico?.AliquotaIss,

@@ -165,19 +165,19 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.NotaSaida
         private TipoSituacaoDocumentoFiscal VerificarSituacaoDocumento(EStatusLancamento status, int statusNfe)
         {
             var codigoNfeInutilizadas = new List<int> { 110, 205, 301, 303 };
-            var docSituacao = TipoSituacaoDocumentoFiscal.Outros;
+            var docSituacao = TipoSituacaoDocumentoFiscal.DocumentoRegular;
 
             if (status == EStatusLancamento.Normal)
             {
-                docSituacao = TipoSituacaoDocumentoFiscal.Outros; // 0
+                docSituacao = TipoSituacaoDocumentoFiscal.DocumentoRegular; // 0
             }
             else if (status == EStatusLancamento.Cancelado && !(codigoNfeInutilizadas.Contains(statusNfe)))
             {
-                docSituacao = TipoSituacaoDocumentoFiscal.Cancelado; //2
+                docSituacao = TipoSituacaoDocumentoFiscal.DocumentoCancelado; //2
             }
             else if (status == EStatusLancamento.Cancelado && codigoNfeInutilizadas.Contains(statusNfe))
             {
-                docSituacao = TipoSituacaoDocumentoFiscal.Inutilizado; //4
+                docSituacao = TipoSituacaoDocumentoFiscal.NfeDenegada; //4
             }
 
             return docSituacao;

@@ -36,7 +36,7 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.OutrasNotas
             return new ImpostoCfop
             {
                 Natureza = int.Parse(new Regex("[^0-9]").Replace(item.DescricaoCfop, "") + (formaPagamento.TipoPagamento != TipoPagamento.Vista ? natureza.DescricaoExtensaoContabil : natureza.DescricaoExtensaoContabilVista)),
-                TipoImposto = nota.Especie.ToUpper() == "NFS" || nota.Especie.ToUpper() == "NFSE" ? TipoImposto.ImpostoRetido : TipoImposto.Imposto,
+                TipoImposto = nota.Especie.ToUpper() == "NFS" || nota.Especie.ToUpper() == "NFSE" ? TipoImposto.Iss : TipoImposto.Icms,
                 ValorContabilImposto = isEntrada ? CalcularValorContabilEntrada(nota, item, configuracaoExportacaoContabil.WebServiceEntradaDescontaFunrural, natureza, empresa.RamoAtividade != Mivorio.Empresarial.Entities.Empresa.Enum.RamoAtividade.Importacao, itensValidos) : CalcularValorContabilSaida(nota, natureza, item, itensValidos),
                 BaseCalculoImposto = nota.Especie.ToUpper() == "NFS" || nota.Especie.ToUpper() == "NFSE" ? retido != null ? retido.ValorBaseCalculoIss : 0 : item.ValorBaseIcms,
                 AliquotaImposto = nota.Especie.ToUpper() == "NFS" || nota.Especie.ToUpper() == "NFSE" ? retido != null ? retido.AliquotaIss : 0 : item.AliquotaIcms + item.AliquotaFcp,

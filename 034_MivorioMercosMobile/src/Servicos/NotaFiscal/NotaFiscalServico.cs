@@ -179,7 +179,7 @@ namespace Mivorio.MercosMobile.Servicos.NotaFiscal
             {
                 try
                 {
-                    if ((nota.NotasFiscaisIntegracoesApi == null) && (nota.Status == EStatusLancamento.NotaFiscalAutorizada))
+                    if ((nota.NotasFiscaisIntegracoesApi == null) && (nota.Status == EStatusLancamento.Autorizada))
                     {
                         IntegrarNotaMercos(nota);
                     }

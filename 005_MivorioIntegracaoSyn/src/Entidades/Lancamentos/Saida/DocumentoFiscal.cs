@@ -124,7 +124,7 @@ namespace Mivorio.IntegracaoSyn.Entidades.Lancamentos.Saida
         /// <summary>
         /// Left-padded with '0', so numeric codes keep their leading zeros.
         /// </summary>
-        [ValorNumerico(Indice = 33, LadoPad = LadoPad.Esquerdo, CaracterPad = '0')]
+        [ValorNumerico(Indice = 33, LadoPad = LadoPad.Esquerda, CaracterPad = '0')]
         public int MeioPagamento { get; set; }
 
         [ValorTexto(Indice = 34)]
@@ -133,7 +133,7 @@ namespace Mivorio.IntegracaoSyn.Entidades.Lancamentos.Saida
         /// <summary>
         /// The enum is written as its number, with zeros padded on the left.
         /// </summary>
-        [ValorNumerico(Indice = 35, LadoPad = LadoPad.Esquerdo, CaracterPad = '0')]
+        [ValorNumerico(Indice = 35, LadoPad = LadoPad.Esquerda, CaracterPad = '0')]
         public TipoSituacaoDocumentoFiscal CodigoSituacaoDocumentoFiscal { get; set; }
 
         /// <summary>
@@ -142,13 +142,13 @@ namespace Mivorio.IntegracaoSyn.Entidades.Lancamentos.Saida
         [ValorTexto(Indice = 36)]
         public string SiglaEstadoOrigem { get; } = "";
 
-        [ValorNumerico(Indice = 37, LadoPad = LadoPad.Esquerdo, CaracterPad = '0')]
+        [ValorNumerico(Indice = 37, LadoPad = LadoPad.Esquerda, CaracterPad = '0')]
         public int? CodigoRaisOrigem { get; set; }
 
         [ValorTexto(Indice = 38)]
         public string SiglaEstadoDestino { get; } = "";
 
-        [ValorNumerico(Indice = 39, LadoPad = LadoPad.Esquerdo, CaracterPad = '0')]
+        [ValorNumerico(Indice = 39, LadoPad = LadoPad.Esquerda, CaracterPad = '0')]
         public int? CodigoRaisDestino { get; set; }
 
         /// <summary>

@@ -5,7 +5,6 @@ namespace Mivorio.Empresarial.Entities.Empresa.Enum
     {
         Comercio = 0,
         Importacao = 1,
-        IMPORTADORA = Importacao,
         ComercioDeCombustiveis = 2,
         SetorPublico = 3,
         OrganizacoesInternacionais = 4

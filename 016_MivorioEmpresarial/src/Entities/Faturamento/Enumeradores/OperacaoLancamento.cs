@@ -1,15 +1,10 @@
 namespace Mivorio.Empresarial.Entities.Faturamento.Enumeradores
 {
     /// <summary>
-    /// What the screen is doing with the document when it validates the payment term; the screens
-    /// name the inclusion Inclusao, Incluir, Insercao, OperacaoIncluir and Gravar.
+    /// What the screen is doing with the document when it validates the payment term.
     /// </summary>
     public enum OperacaoLancamento
     {
         Inclusao = 1,
-        Incluir = Inclusao,
-        Insercao = Inclusao,
-        OperacaoIncluir = Inclusao,
-        Gravar = Inclusao,
     }
 }

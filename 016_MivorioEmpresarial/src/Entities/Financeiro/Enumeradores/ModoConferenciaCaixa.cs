@@ -1,13 +1,11 @@
 namespace Mivorio.Empresarial.Entities.Financeiro.Enumeradores
 {
     /// <summary>
-    /// How the branch counts its cash register (TBL_FINANCEIRO_CONFIGURACOES.NR_MODO_CONFERENCIA_CAIXA); 0, which
-    /// the screens name NaoUtiliza, NaoExiste and Nenhum, hides the cash-register controls.
+    /// How the branch counts its cash register (TBL_FINANCEIRO_CONFIGURACOES.NR_MODO_CONFERENCIA_CAIXA); 0 (NaoUtiliza)
+    /// hides the cash-register controls.
     /// </summary>
     public enum ModoConferenciaCaixa
     {
         NaoUtiliza = 0,
-        NaoExiste = NaoUtiliza,
-        Nenhum = NaoUtiliza,
     }
 }

@@ -8,12 +8,10 @@ namespace Mivorio.Empresarial.Utilitarios.Enums.Faturamento
     {
         Normal = 1,
         Cancelado = 2,
-        CANCELADO = Cancelado,
         Excluido = 3,
         Finalizado = 4,
         Autorizada = 5,
         DevolucaoVenda = 6,
-        PagamentoRecalculado = 7,
-        NotaFiscalAutorizada = Autorizada
+        PagamentoRecalculado = 7
     }
 }

@@ -57,7 +57,7 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.OutrasNota.Saida
                 FinalidadeOperacao = entidadeClassificacao != null && entidadeClassificacao.Codigo > 0 ? entidadeClassificacao.NumeroClassificacao : 0,
                 TipoPagamento = (Mivorio.IntegracaoSyn.Entidades.Enumeradores.TipoPagamento)formaPagamento.TipoPagamento,
                 MeioPagamento = formaPagamento.NumeroFormaPagamentoNfe,
-                CodigoSituacaoDocumentoFiscal = nota.StatusNfe == (int)ETipoNotaEmitida.Cancelada ? TipoSituacaoDocumentoFiscal.Cancelado : TipoSituacaoDocumentoFiscal.Integro,
+                CodigoSituacaoDocumentoFiscal = nota.StatusNfe == (int)ETipoNotaEmitida.Cancelada ? TipoSituacaoDocumentoFiscal.DocumentoCancelado : TipoSituacaoDocumentoFiscal.DocumentoRegular,
                 Cancelado = nota.StatusNfe == (int)ETipoNotaEmitida.Cancelada,
                 ModalidadeFrete = nota.CodigoFrete,
                 CodigoLancamento = nota.Codigo

@@ -90,10 +90,10 @@ namespace Mivorio.Empresarial.IntegracaoSyn
                     new GeracaoLogIntegracaoSynServico<U>(_contexto).AtualizarTabelaLogIntegracaoSyn(dadosIntegrar, respostaIntegracao.Dados.DadosId);
                 }
                 else
-                    log = GerarLog(MensagemLog, checkbox, filtros.DataEmissaoInicial, StatusRequisicao.Erro);
+                    log = GerarLog(MensagemLog, checkbox, filtros.DataEmissaoInicial, StatusRequisicao.Falha);
             }
             else
-                log = GerarLog(MensagemLog, checkbox, filtros.DataEmissaoInicial, StatusRequisicao.Erro, true);
+                log = GerarLog(MensagemLog, checkbox, filtros.DataEmissaoInicial, StatusRequisicao.Falha, true);
 
             return new LogIntegracao()
             {

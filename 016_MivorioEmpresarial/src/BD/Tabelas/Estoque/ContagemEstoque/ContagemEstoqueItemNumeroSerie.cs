@@ -4,7 +4,7 @@ namespace Mivorio.Empresarial.BD.Tabelas.Estoque.ContagemEstoque
 {
     /// <summary>A serial number counted for a stock-count item (TBL_CONTAGEM_ESTOQUE_ITENS_NUMEROS_SERIE).</summary>
     [Table("TBL_CONTAGEM_ESTOQUE_ITENS_NUMEROS_SERIE")]
-    public class ContagemEstoqueItemNumeroSerie
+    public partial class ContagemEstoqueItemNumeroSerie
     {
         [Column("CD_ID")]
         public int Codigo { get; set; }
