@@ -131,6 +131,25 @@ namespace calviFenDeclaracaoImportacaoEnti.Tests
         }
 
         [Fact]
+        public void LerDeclaracaoImposto_CadaItemLevaONumeroDaSuaAdicao()
+        {
+            var di = LeitorDI.LerDeclaracaoImposto(@"<ListaDeclaracoes><declaracaoImportacao>
+  <adicao><numeroAdicao>001</numeroAdicao><dadosMercadoriaCodigoNcm>84713012</dadosMercadoriaCodigoNcm>
+    <mercadoria><numeroSequencialItem>01</numeroSequencialItem></mercadoria>
+    <mercadoria><numeroSequencialItem>02</numeroSequencialItem></mercadoria></adicao>
+  <adicao><numeroAdicao>002</numeroAdicao><dadosMercadoriaCodigoNcm>85044010</dadosMercadoriaCodigoNcm>
+    <mercadoria><numeroSequencialItem>01</numeroSequencialItem></mercadoria></adicao>
+  <adicao><numeroAdicao>003</numeroAdicao></adicao>
+</declaracaoImportacao></ListaDeclaracoes>");
+
+            Assert.Equal(new[] { "1", "1" }, Array.ConvertAll(di.Adicoes[0].Mercadorias, m => m.NumeroAdicao));
+            var item = di.Adicoes[1].Mercadorias[0];
+            Assert.Equal("2", item.NumeroAdicao);
+            // The product import finds an item's addition by this number, for the addition's NCM.
+            Assert.Equal("85044010", Array.Find(di.Adicoes, ad => ad.NumeroAdicao.ToString() == item.NumeroAdicao).DadosMercadoriaCodigoNcm);
+        }
+
+        [Fact]
         public void LerDeclaracaoImposto_SemEstadoUsaPaisESemNumeroUsaZero()
         {
             var fornecedor = LeitorDI.LerDeclaracaoImposto(Xml("  ", "S/N")).Fornecedor;

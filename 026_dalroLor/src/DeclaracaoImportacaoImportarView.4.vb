@@ -79,9 +79,9 @@ Partial Public Class DeclaracaoImportacaoImportarView
             ' is therefore created once, linked to the supplier of the first declaration handled.
             For Each mercadoria In mercadoriass
               If (mercadoria.Codigo <= 0) Then
-                ' First throws if this declaration has no addition with the item's sequence. The
+                ' First throws if this declaration has no addition with the item's addition number. The
                 ' Catch below then stops the import, and materials already created stay created.
-                Dim adicao = declaracaoImportacaoItem.Adicoes.First(Function(ad) ad.DadosMercadoriaCodigoSequencial = mercadoria.Sequencia)
+                Dim adicao = declaracaoImportacaoItem.Adicoes.First(Function(ad) ad.NumeroAdicao = mercadoria.NumeroAdicao)
                 Dim codigoUnidade As Integer
                 codigoUnidade = unidades.Where(Function(x) x.Value = mercadoria.UnidadeMedida.ToUpper()).Select(Function(u) u.Key).FirstOrDefault()
                 If (codigoUnidade <= 0) Then

@@ -2,6 +2,7 @@ using System;
 using System.Linq;
 using Mivorio.Empresarial.BD;
 using Mivorio.Empresarial.Dominio.Entidades.TimeSheet;
+using Mivorio.Empresarial.Dominio.ObjetosDeValor;
 using MivorioEmpresarialUI.Tests.BancoDados;
 using Xunit;
 using Servicos = Mivorio.Empresarial.Servico.TimeSheet;
@@ -61,6 +62,32 @@ namespace MivorioEmpresarialUI.Tests.TimeSheet
             Assert.False(servico.validarLancamentoFechado(new DateTime(2024, 4, 30, 18, 0, 0)));
             Assert.True(servico.validarLancamentoFechado(new DateTime(2024, 3, 31, 23, 0, 0)));
             Assert.True(servico.validarLancamentoFechado(new DateTime(2024, 5, 1)));
+        }
+
+        [Fact]
+        public void SoAdministradorAlteraOFaturamento()
+        {
+            Assert.True(servico.permiteAlterarFaturamento(new PermissaoUsuario { xAdmin = true, xAlterar = true }));
+            Assert.False(servico.permiteAlterarFaturamento(new PermissaoUsuario { xAlterar = true }));
+            Assert.False(servico.permiteAlterarFaturamento(null));
+        }
+
+        [Fact]
+        public void ContratoComValorFixoNaoFaturaPorPadrao()
+        {
+            using (var contexto = new BancoContexto())
+                contexto.ExecutarComando("INSERT INTO TBL_CONTRATOS_GESTAO_VALORES_FIXOS (CD_CONTRATO) VALUES (9)");
+
+            Assert.False(servico.faturarContratoPorPadrao(9));
+            Assert.True(servico.faturarContratoPorPadrao(10));
+        }
+
+        [Fact]
+        public void DetalhamentoDeHorasPerguntaNaoFaturaOuFatura()
+        {
+            Assert.Null(servico.faturarDetalhamento(0));
+            Assert.False(servico.faturarDetalhamento(2));
+            Assert.True(servico.faturarDetalhamento(1));
         }
     }
 }

@@ -133,7 +133,8 @@ namespace Mivorio.Empresarial.UI.ViewModels.TimeSheet
                         // nrFaturarHoras 0 means the hour detail leaves billing open: outside
                         // search mode the user is asked, and the checkbox stays editable. Other
                         // values fix billing and lock the checkbox for non-admins.
-                        if (horasContrato.nrFaturarHoras == 0)
+                        Boolean? faturar = servico.faturarDetalhamento(horasContrato.nrFaturarHoras);
+                        if (faturar == null)
                         {
                             // In search mode the dialog is skipped, so browsing records never
                             // changes their billing flag.
@@ -152,29 +153,10 @@ namespace Mivorio.Empresarial.UI.ViewModels.TimeSheet
                                 faturarHorasHabilitado = true;
                             }
                         }
-                        else if (horasContrato.nrFaturarHoras == 2)
-                        {
-                            indiceFaturar = 0;
-                            if (permissoesUsuario != null && permissoesUsuario.xAdmin)
-                            {
-                                faturarHorasHabilitado = permissoesUsuario.xAdmin;
-                            }
-                            else
-                            {
-                                faturarHorasHabilitado = false;
-                            }
-                        }
                         else
                         {
-                            indiceFaturar = 1;
-                            if (permissoesUsuario != null && permissoesUsuario.xAdmin)
-                            {
-                                faturarHorasHabilitado = permissoesUsuario.xAdmin;
-                            }
-                            else
-                            {
-                                faturarHorasHabilitado = false;
-                            }
+                            indiceFaturar = faturar.Value ? 1 : 0;
+                            faturarHorasHabilitado = servico.permiteAlterarFaturamento(permissoesUsuario);
                         }
 
                         OnPropertyChanged();
@@ -259,17 +241,9 @@ namespace Mivorio.Empresarial.UI.ViewModels.TimeSheet
                             whereContrato = (String.Empty);
                         }
 
-                        Servico.ContratoGestaoValorFixo gestaoValorFixo = new Servico.ContratoGestaoValorFixo();
                         // Contracts with fixed-value management entries default to not billed. The
                         // hour-detail handler may override this afterwards.
-                        if (gestaoValorFixo.Count(contrat.cdContrato) > 0)
-                        {
-                            indiceFaturar = 0;
-                        }
-                        else
-                        {
-                            indiceFaturar = 1;
-                        }
+                        indiceFaturar = log.faturarContratoPorPadrao(contrat.cdContrato) ? 1 : 0;
 
                         if (menu != TipoMenuEnum.Pesquisar)
                         {
@@ -364,7 +338,7 @@ namespace Mivorio.Empresarial.UI.ViewModels.TimeSheet
                     camposHabilitados = true;
                     // With permissions present, only admins may change the billing flag while
                     // editing.
-                    faturarHorasHabilitado = permissoesUsuario.xAdmin;
+                    faturarHorasHabilitado = servico.permiteAlterarFaturamento(permissoesUsuario);
                     ToggleFuncionario();
                     OnPropertyChanged();
                     Teclado.SendKey(Key.Tab);

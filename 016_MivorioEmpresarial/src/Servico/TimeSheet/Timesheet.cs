@@ -4,6 +4,7 @@ using System.Linq;
 using LinqToDB;
 using Mivorio.Empresarial.BD;
 using Mivorio.Empresarial.Dominio.Entidades;
+using Mivorio.Empresarial.Dominio.ObjetosDeValor;
 using Mivorio.Empresarial.Dominio.ObjetosDeValor.TimeSheet;
 using Entidades = Mivorio.Empresarial.Dominio.Entidades.TimeSheet;
 
@@ -61,6 +62,24 @@ namespace Mivorio.Empresarial.Servico.TimeSheet
                     consulta = consulta.Where(t => t.data < filtro.dtFinal.Value.Date.AddDays(1));
                 return consulta.OrderBy(t => t.data).ThenBy(t => t.hrInicio).ToList();
             }
+        }
+
+        /// <summary>True when the user may change the billing flag that an hour detail or an edit fixed: admins only.</summary>
+        public bool permiteAlterarFaturamento(PermissaoUsuario permissoes)
+        {
+            return permissoes != null && permissoes.xAdmin;
+        }
+
+        /// <summary>The contract's billing default: contracts with fixed values are not billed.</summary>
+        public bool faturarContratoPorPadrao(int cdContrato)
+        {
+            return new ContratoGestaoValorFixo().Count(cdContrato) == 0;
+        }
+
+        /// <summary>The billing flag an hour detail sets (nrFaturarHoras): null to ask (0), false (2), true otherwise.</summary>
+        public bool? faturarDetalhamento(int nrFaturarHoras)
+        {
+            return nrFaturarHoras == 0 ? (bool?)null : nrFaturarHoras != 2;
         }
 
         /// <summary>True when the contract has hour details registered.</summary>

@@ -16,6 +16,12 @@ namespace calviFen.DeclaracaoImportacao.Services
         {
             var declaracaoImportacao = (ListaDeclaracoes)XmlUtils.Deserializar(xml, typeof(Entities.ListaDeclaracoes));
 
+            // Each item carries the number of the addition that holds it: the goods grid shows it and
+            // the product import finds the item's addition by it.
+            foreach (var adicao in declaracaoImportacao.DeclaracaoImportacao.Adicoes)
+                foreach (var mercadoria in adicao.Mercadorias ?? new Mercadoria[0])
+                    mercadoria.NumeroAdicao = adicao.NumeroAdicao.ToString();
+
             // Pegando o primeiro fornecedor da adição, segundo a norma da RFB somente a primeira adição pode ter mais de 1 fornecedores
             if (declaracaoImportacao.DeclaracaoImportacao.Adicoes.Length > 0)
             {
