@@ -1,0 +1,37 @@
+using System.Linq;
+using LinqToDB;
+using Mivorio.Empresarial.BD;
+using Mivorio.Empresarial.BD.Tabelas;
+
+namespace Mivorio.Empresarial.Repositorio.Faturamentos
+{
+    /// <summary>
+    /// The invoicing search service under the name 026's invoice screens use: the invoice and item reads of
+    /// FaturamentoServicoBusca, plus the invoice's series (TBL_EMPRESAS_FILIAIS_SERIE_NOTAS, joined on CD_SERIE
+    /// as 026's own SQL joins it).
+    /// </summary>
+    public class BuscaFaturamentoServico : FaturamentoServicoBusca
+    {
+        private readonly BancoContextoBase _contexto;
+
+        public BuscaFaturamentoServico(BancoContextoBase contexto) : base(contexto)
+        {
+            _contexto = contexto;
+        }
+
+        /// <summary>The series of the invoice with that launch code, or null.</summary>
+        public SerieNota ObterSerieNota(int codigoLancamento)
+        {
+            return (from nota in _contexto.GetTable<NotaFiscal>()
+                    join serie in _contexto.GetTable<SerieNota>() on nota.CodigoSerie equals serie.Codigo
+                    where nota.Codigo == codigoLancamento
+                    select serie).FirstOrDefault();
+        }
+
+        /// <summary>The series with that code (its Sintegra code is copied onto the invoice), or null.</summary>
+        public SerieNota ObterCodigoSintegraSerieNota(int codigoSerie)
+        {
+            return _contexto.GetTable<SerieNota>().FirstOrDefault(x => x.Codigo == codigoSerie);
+        }
+    }
+}

@@ -1,0 +1,38 @@
+using System;
+using System.Linq;
+using LinqToDB.Data;
+using Mivorio.Empresarial.BD;
+using Mivorio.Empresarial.Entities.Faturamento.Orcamento;
+
+namespace Mivorio.Empresarial.Repositorio.Faturamentos.Orcamentos
+{
+    /// <summary>Reads the quotations (TBL_ORCAMENTOS) for the quotation screens.</summary>
+    public class BuscaOrcamentoServico
+    {
+        private readonly BancoContextoBase _contexto;
+
+        public BuscaOrcamentoServico(BancoContextoBase contexto)
+        {
+            _contexto = contexto;
+        }
+
+        /// <summary>
+        /// The quotation with that code, with the columns 026's own SQL reads from TBL_ORCAMENTOS (payment form,
+        /// situation); null when there is none. The screens use it to remove the payments of a quotation whose
+        /// instalments fell below the minimum.
+        /// </summary>
+        public Orcamento ObterOrcamento(int codigoOrcamento)
+        {
+            return _contexto.Query(
+                    leitor => new Orcamento
+                    {
+                        Codigo = Convert.ToInt32(leitor.GetValue(0)),
+                        CodigoFormaPagamento = leitor.IsDBNull(1) ? 0 : Convert.ToInt32(leitor.GetValue(1)),
+                        CodigoStatusSituacao = leitor.IsDBNull(2) ? 0 : Convert.ToInt32(leitor.GetValue(2)),
+                    },
+                    "SELECT CD_ORCAMENTO, CD_FORMA_PAGAMENTO, CD_STATUS_SITUACAO FROM TBL_ORCAMENTOS WHERE CD_ORCAMENTO = @orcamento",
+                    new DataParameter("orcamento", codigoOrcamento))
+                .FirstOrDefault();
+        }
+    }
+}
