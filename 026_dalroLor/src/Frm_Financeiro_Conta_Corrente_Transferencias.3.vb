@@ -586,7 +586,7 @@ Partial Public Class frm_Financeiro_Conta_Corrente_Transferencias
             If Variaveis.X_WebService = True Then
                 If IsNumeric(lbl_Cod.Text) = False Then Exit Sub
 
-                Dim _integracaoFiscais As New jalneMex.Mivorio_Tributario()
+                Dim _integracaoFiscais As New Mivorio_Tributario()
 
                 Dim conexao As New jalneMex.Conexao
 

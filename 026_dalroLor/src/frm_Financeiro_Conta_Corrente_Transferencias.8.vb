@@ -283,7 +283,7 @@ Partial Public Class frm_Financeiro_Conta_Corrente_Transferencias
         ' Export happens only when web service integration is on and a saved transfer is loaded.
         If X_WebService Then
             If IsNumeric(lbl_Cod.Text) Then
-                Dim Mivorio_Tributario As New jalneMex.Mivorio_Tributario
+                Dim Mivorio_Tributario As New Mivorio_Tributario
                 Dim Conexao As New jalneMex.Conexao
 
                 Conexao.CnBanco_Principal = CnBanco 'DEFINE A VARIÁVEL CNBANCO_PRINCIPAL PARA CONSULTAS NO BD

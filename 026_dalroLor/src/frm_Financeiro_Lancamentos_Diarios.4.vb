@@ -263,7 +263,7 @@ Partial Public Class frm_Financeiro_Lancamentos_Diarios
                 ' Export needs a saved code. This exit also skips the cost-detailing step below.
                 If Not IsNumeric(lbl_Cod.Text) Then Exit Sub
 
-                Dim xExecuta As New jalneMex.Mivorio_Tributario
+                Dim xExecuta As New Mivorio_Tributario
 
                 Dim X_Conectar_WS As New jalneMex.Conexao
                 X_Conectar_WS.CnBanco_Principal = CnBanco

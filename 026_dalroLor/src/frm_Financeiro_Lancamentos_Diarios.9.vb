@@ -351,13 +351,13 @@ Partial Public Class frm_Financeiro_Lancamentos_Diarios
 
 #Region "Click"
     Private Sub btn_Mivorio_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Mivorio.Click
-        Dim nMivorio_Tributario As jalneMex.Mivorio_Tributario
+        Dim nMivorio_Tributario As Mivorio_Tributario
         Dim ClasseConexao As jalneMex.Conexao
         ' Export runs only when X_WebService is on and a saved entry is loaded (numeric lbl_Cod).
         ' Otherwise the click does nothing.
         If X_WebService = True Then
             If IsNumeric(lbl_Cod.Text) Then
-                nMivorio_Tributario = New jalneMex.Mivorio_Tributario
+                nMivorio_Tributario = New Mivorio_Tributario
                 ClasseConexao = New jalneMex.Conexao
                 ClasseConexao.CnBanco_Principal = CnBanco
                 ClasseConexao.CnBanco_Log_Principal = CnBanco_Log

@@ -258,7 +258,7 @@ Partial Public Class frm_Importar_CTe
             ' The connection object gets the main and log connections before the tax entry is
             ' sent.
             If Variaveis.X_WebService = True Then
-                Dim Integracao_WS_Mivorio_Tributario As jalneMex.Mivorio_Tributario = New jalneMex.Mivorio_Tributario
+                Dim Integracao_WS_Mivorio_Tributario As Mivorio_Tributario = New Mivorio_Tributario
 
                 Dim Conexao_WebServices As jalneMex.Conexao = New jalneMex.Conexao
                 Conexao_WebServices.CnBanco_Principal = ConexaoBd.CnBanco

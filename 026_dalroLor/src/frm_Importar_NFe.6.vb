@@ -22,7 +22,7 @@ Partial Public Class frm_Importar_NFe
 
         ' cod_Entrada is narrowed with CInt, so an entry code beyond the Integer range throws
         ' OverflowException here.
-        Dim _lancamentoContabil = New Contabilizacao.Contabilizacao(ConexaoBd.CnBanco, origem, CInt(cod_Entrada), DebitoReconhecido, Variaveis.Codigo_Usuario)
+        Dim _lancamentoContabil = New Contabilizacao(ConexaoBd.CnBanco, origem, CInt(cod_Entrada), DebitoReconhecido, Variaveis.Codigo_Usuario)
         _lancamentoContabil.ProcessarLancamento()
     End Sub
 

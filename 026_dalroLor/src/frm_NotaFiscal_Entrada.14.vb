@@ -435,7 +435,7 @@ Partial Public Class frm_NotaFiscal_Entrada
             ' Fiscal data is exported to the web service only when X_WebService is on, after the
             ' stock and cost updates above.
             If X_WebService = True Then
-                Dim X_Mivorio_Tributario As New jalneMex.Mivorio_Tributario
+                Dim X_Mivorio_Tributario As New Mivorio_Tributario
 
                 Dim X_Conexao As New jalneMex.Conexao
 

@@ -477,7 +477,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
             If X_WebService = True And X_NFe = False And X_NFSe = False Then
                 If IsNumeric(lbl_Cod.Text) = False Then Exit Sub
 
-                Dim mMivorio_Tributario As New jalneMex.Mivorio_Tributario
+                Dim mMivorio_Tributario As New Mivorio_Tributario
                 Dim mConexao As New jalneMex.Conexao
                 mConexao.CnBanco_Principal = CnBanco
                 mConexao.CnBanco_Log_Principal = CnBanco_Log

@@ -360,7 +360,7 @@ Partial Public Class frm_Orcamentos_Gerar_Dados_Automaticos
                     ' is painted green.
                     If Not IsNumeric(Cod_Lancamento_NF) Then Exit Sub
 
-                    Dim Mivorio_Tributario As New jalneMex.Mivorio_Tributario
+                    Dim Mivorio_Tributario As New Mivorio_Tributario
                     Dim CnBanco As New jalneMex.Conexao
 
                     CnBanco.CnBanco_Principal = ConexaoBd.CnBanco

@@ -159,7 +159,7 @@ Partial Public Class frm_Outras_Notas_Dinamico
                 If Variaveis.X_WebService Then
                     If Not IsNumeric(Cod_Lancamento_NF) Then Exit Sub
 
-                    Dim Mivorio_Tributario As New jalneMex.Mivorio_Tributario
+                    Dim Mivorio_Tributario As New Mivorio_Tributario
                     Dim Configuracao As New jalneMex.Conexao
 
                     Configuracao.CnBanco_Principal = ConexaoBd.CnBanco
