@@ -1,0 +1,26 @@
+using System.Linq;
+using LinqToDB.Data;
+using Mivorio.Empresarial.BD;
+using Mivorio.Empresarial.DBO;
+
+namespace Mivorio.Empresarial.Negocios.Faturamento.Outras_Notas
+{
+    /// <summary>The other-notes service 026's NF-e import and other-notes export screens build (TBL_NOTAS_EMITIDAS_ITENS).</summary>
+    public class OutrasNotasServico
+    {
+        private readonly IRepositorioBase _repositorio;
+
+        public OutrasNotasServico(IRepositorioBase repositorio)
+        {
+            _repositorio = repositorio;
+        }
+
+        /// <summary>The CFOP (DS_CFOP) of the note (CD_NOTA, as 026's SQL keys the items)'s item, or null when the note has no such item.</summary>
+        public string RetornaCfopDoItem(int codigoNota, int codigoItem)
+        {
+            using (var contexto = new BancoContexto())
+                return contexto.Query<string>("SELECT DS_CFOP FROM TBL_NOTAS_EMITIDAS_ITENS WHERE CD_NOTA = @nota AND CD_ITEM = @item",
+                    new DataParameter("nota", codigoNota), new DataParameter("item", codigoItem)).FirstOrDefault();
+        }
+    }
+}
