@@ -30,10 +30,10 @@ namespace Mivorio.Empresarial.Repositorio.Materiais
         }
 
         /// <summary>The material's stock in the warehouse, or null when the warehouse holds none of it.</summary>
-        public EstoqueAlmoxarifado ObterNumeroEstoqueMaterial(int codigoMaterial, int codigoAlmoxarifado)
+        public MaterialEstoqueAlmoxarifado ObterNumeroEstoqueMaterial(int codigoMaterial, int codigoAlmoxarifado)
         {
             using (var contexto = new BancoContexto())
-                return contexto.Query<EstoqueAlmoxarifado>(
+                return contexto.Query<MaterialEstoqueAlmoxarifado>(
                     "SELECT E.CD_MATERIAL AS CodigoMaterial, M.DS_MATERIAL AS DescricaoMaterial, E.CD_ALMOXARIFADO AS CodigoAlmoxarifado, E.NR_ESTOQUE AS NumeroEstoque " +
                     "FROM TBL_MATERIAIS_ESTOQUE_ALMOXARIFADO E LEFT JOIN TBL_MATERIAIS M ON M.CD_MATERIAL = E.CD_MATERIAL " +
                     "WHERE E.CD_MATERIAL = @material AND E.CD_ALMOXARIFADO = @almoxarifado",
