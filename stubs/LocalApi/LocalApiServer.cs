@@ -1,6 +1,7 @@
 // Stand-in support: a small HTTP server on 127.0.0.1 (HttpListener) on which the stand-ins of the
 // remote APIs in stubs/ answer. Each stand-in derives from it and computes its answers in Handle.
 using System;
+using System.Collections.Generic;
 using System.IO;
 using System.Net;
 using System.Net.Sockets;
@@ -29,6 +30,51 @@ namespace LocalApi
                     return i < 0 ? "" : Uri.UnescapeDataString(par.Substring(i + 1).Replace('+', ' '));
             }
             return null;
+        }
+
+        /// <summary>The parts of a multipart body as (field name, (file name, bytes)); the boundary is
+        /// taken from the content type, whatever its media type.</summary>
+        public List<KeyValuePair<string, KeyValuePair<string, byte[]>>> Partes()
+        {
+            var result = new List<KeyValuePair<string, KeyValuePair<string, byte[]>>>();
+            var type = ContentType ?? "";
+            int b = type.IndexOf("boundary=", StringComparison.OrdinalIgnoreCase);
+            if (b < 0) return result;
+            var boundary = Encoding.ASCII.GetBytes("--" + type.Substring(b + 9).Trim('"', ' '));
+            int pos = IndexOf(RawBody, boundary, 0);
+            while (pos >= 0)
+            {
+                int start = pos + boundary.Length;
+                if (start + 1 < RawBody.Length && RawBody[start] == '-' && RawBody[start + 1] == '-') break;
+                int next = IndexOf(RawBody, boundary, start);
+                if (next < 0) break;
+                int headerEnd = IndexOf(RawBody, Encoding.ASCII.GetBytes("\r\n\r\n"), start);
+                var headers = Encoding.UTF8.GetString(RawBody, start, headerEnd - start);
+                int dataStart = headerEnd + 4, dataEnd = next - 2;
+                var data = new byte[Math.Max(0, dataEnd - dataStart)];
+                Array.Copy(RawBody, dataStart, data, 0, data.Length);
+                result.Add(new KeyValuePair<string, KeyValuePair<string, byte[]>>(
+                    Atributo(headers, "name"), new KeyValuePair<string, byte[]>(Atributo(headers, "filename"), data)));
+                pos = next;
+            }
+            return result;
+        }
+
+        static string Atributo(string headers, string name)
+        {
+            var m = System.Text.RegularExpressions.Regex.Match(headers, "[; ]" + name + "=\"?([^\";\r\n]*)\"?");
+            return m.Success ? m.Groups[1].Value : null;
+        }
+
+        static int IndexOf(byte[] data, byte[] pattern, int from)
+        {
+            for (int i = from; i <= data.Length - pattern.Length; i++)
+            {
+                int j = 0;
+                while (j < pattern.Length && data[i + j] == pattern[j]) j++;
+                if (j == pattern.Length) return i;
+            }
+            return -1;
         }
     }
 

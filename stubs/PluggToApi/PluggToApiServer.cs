@@ -85,8 +85,8 @@ namespace PluggToApi
                     var order = Orders.FirstOrDefault(o => (string)o["id"] == parts[1]);
                     if (order == null || !(order["shipments"] is JArray shipments) || !shipments.Any(s => (string)s["id"] == parts[3]))
                         return Error(404, "shipment not found");
-                    var file = MultipartFile(request, "file");
-                    if (file == null) return Error(400, "file required");
+                    var file = request.Partes().FirstOrDefault(p => p.Key == "file");
+                    if (file.Key == null) return Error(400, "file required");
                     InvoiceXmls[parts[1] + "/" + parts[3]] = file.Value;
                     return Json(200, new JObject { ["Order"] = order });
                 }
@@ -120,50 +120,6 @@ namespace PluggToApi
                 ["limit"] = limit,
                 ["result"] = new JArray(page.Select(o => new JObject { ["Order"] = o }))
             });
-        }
-
-        /// <summary>The named file of a multipart body: file name and bytes.</summary>
-        static KeyValuePair<string, byte[]>? MultipartFile(LocalRequest request, string field)
-        {
-            var type = request.ContentType ?? "";
-            int b = type.IndexOf("boundary=", StringComparison.OrdinalIgnoreCase);
-            if (b < 0) return null;
-            var boundary = Encoding.ASCII.GetBytes("--" + type.Substring(b + 9).Trim('"', ' '));
-            var body = request.RawBody;
-            int pos = IndexOf(body, boundary, 0);
-            while (pos >= 0)
-            {
-                int start = pos + boundary.Length;
-                int next = IndexOf(body, boundary, start);
-                if (next < 0) break;
-                int headerEnd = IndexOf(body, Encoding.ASCII.GetBytes("\r\n\r\n"), start);
-                var headers = Encoding.UTF8.GetString(body, start, headerEnd - start);
-                if (Attr(headers, "name") == field)
-                {
-                    var data = new byte[next - 2 - (headerEnd + 4)];
-                    Array.Copy(body, headerEnd + 4, data, 0, data.Length);
-                    return new KeyValuePair<string, byte[]>(Attr(headers, "filename"), data);
-                }
-                pos = next;
-            }
-            return null;
-        }
-
-        static string Attr(string headers, string name)
-        {
-            var m = System.Text.RegularExpressions.Regex.Match(headers, "[; ]" + name + "=\"?([^\";\r\n]*)\"?");
-            return m.Success ? m.Groups[1].Value : null;
-        }
-
-        static int IndexOf(byte[] data, byte[] pattern, int from)
-        {
-            for (int i = from; i <= data.Length - pattern.Length; i++)
-            {
-                int j = 0;
-                while (j < pattern.Length && data[i + j] == pattern[j]) j++;
-                if (j == pattern.Length) return i;
-            }
-            return -1;
         }
 
         static LocalResponse Json(int status, JToken body) => LocalResponse.Text(status, body.ToString(Formatting.None));

@@ -131,7 +131,7 @@ namespace VelmeZaApi
 
         LocalResponse Upload(LocalRequest request)
         {
-            var files = Multipart(request).Where(f => f.Key == "Arquivos").Select(f => f.Value).ToList();
+            var files = request.Partes().Where(f => f.Key == "Arquivos").Select(f => f.Value).ToList();
             if (files.Count == 0) return Fail(400, "Nenhum arquivo enviado.");
             var id = Guid.NewGuid().ToString();
             Attachments[id] = files;
@@ -152,52 +152,6 @@ namespace VelmeZaApi
             doc["id"] = Documents.Count + 1;
             Documents.Add(doc);
             return Ok(new JObject { ["id"] = Documents.Count }, 201);
-        }
-
-        /// <summary>Files of a multipart body as (field name, (file name, bytes)); the boundary is
-        /// taken from the Content-Type, whatever its media type.</summary>
-        static List<KeyValuePair<string, KeyValuePair<string, byte[]>>> Multipart(LocalRequest request)
-        {
-            var result = new List<KeyValuePair<string, KeyValuePair<string, byte[]>>>();
-            var type = request.ContentType ?? "";
-            int b = type.IndexOf("boundary=", StringComparison.OrdinalIgnoreCase);
-            if (b < 0) return result;
-            var boundary = Encoding.ASCII.GetBytes("--" + type.Substring(b + 9).Trim('"', ' '));
-            var body = request.RawBody;
-            int pos = IndexOf(body, boundary, 0);
-            while (pos >= 0)
-            {
-                int start = pos + boundary.Length;
-                if (start + 1 < body.Length && body[start] == '-' && body[start + 1] == '-') break;
-                int next = IndexOf(body, boundary, start);
-                if (next < 0) break;
-                int headerEnd = IndexOf(body, Encoding.ASCII.GetBytes("\r\n\r\n"), start);
-                var headers = Encoding.UTF8.GetString(body, start, headerEnd - start);
-                int dataStart = headerEnd + 4, dataEnd = next - 2;
-                var data = new byte[Math.Max(0, dataEnd - dataStart)];
-                Array.Copy(body, dataStart, data, 0, data.Length);
-                result.Add(new KeyValuePair<string, KeyValuePair<string, byte[]>>(
-                    Attr(headers, "name"), new KeyValuePair<string, byte[]>(Attr(headers, "filename"), data)));
-                pos = next;
-            }
-            return result;
-        }
-
-        static string Attr(string headers, string name)
-        {
-            var m = System.Text.RegularExpressions.Regex.Match(headers, "[; ]" + name + "=\"?([^\";\r\n]*)\"?");
-            return m.Success ? m.Groups[1].Value : null;
-        }
-
-        static int IndexOf(byte[] data, byte[] pattern, int from)
-        {
-            for (int i = from; i <= data.Length - pattern.Length; i++)
-            {
-                int j = 0;
-                while (j < pattern.Length && data[i + j] == pattern[j]) j++;
-                if (j == pattern.Length) return i;
-            }
-            return -1;
         }
 
         /// <summary>The first value of a query key, as a web framework binds a single value.</summary>
