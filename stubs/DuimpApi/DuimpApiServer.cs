@@ -103,7 +103,7 @@ namespace DuimpApi
                 var partes = caminho.Split('/');
                 if (caminho == "duimp-api/api/ext/duimp/chaves-acesso/importadores" && request.Method == "POST")
                 {
-                    var ni = System.Web.HttpUtility.ParseQueryString(request.Body ?? "")["ni-importador"] ?? request.QueryValue("ni-importador");
+                    var ni = request.FormValue("ni-importador") ?? request.QueryValue("ni-importador");
                     if (string.IsNullOrWhiteSpace(ni)) return Erro(422, "DUIMP-ER0001", "Informe o ni-importador.");
                     return Chaves(duimps.Values.Where(d => d.NiImportador == ni));
                 }

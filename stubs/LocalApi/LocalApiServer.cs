@@ -21,12 +21,17 @@ namespace LocalApi
         public WebHeaderCollection Headers;
 
         public string Header(string name) => Headers[name];
-        public string QueryValue(string name)
+        public string QueryValue(string name) => Parametro(Query, name);
+        public string FormValue(string name) => Parametro(Body, name);
+
+        /// <summary>The first value of a name in "a=1&amp;b=2" text (a query or a form body); System.Web is kept
+        /// out: under Mono it takes over the configuration of the process that hosts the stand-in.</summary>
+        public static string Parametro(string texto, string name)
         {
-            foreach (var par in (Query ?? "").Split('&'))
+            foreach (var par in (texto ?? "").Split('&'))
             {
                 var i = par.IndexOf('=');
-                if (Uri.UnescapeDataString(i < 0 ? par : par.Substring(0, i)) == name)
+                if (Uri.UnescapeDataString((i < 0 ? par : par.Substring(0, i)).Replace('+', ' ')) == name)
                     return i < 0 ? "" : Uri.UnescapeDataString(par.Substring(i + 1).Replace('+', ' '));
             }
             return null;

@@ -96,13 +96,12 @@ namespace PluggToApi
 
         LocalResponse Token(LocalRequest request)
         {
-            var form = System.Web.HttpUtility.ParseQueryString(request.Body ?? "");
-            bool known = form["grant_type"] == "password"
-                         && accounts.Any(a => a[0] == form["client_id"] && a[1] == form["client_secret"] && a[2] == form["username"] && a[3] == form["password"]);
+            bool known = request.FormValue("grant_type") == "password"
+                         && accounts.Any(a => a[0] == request.FormValue("client_id") && a[1] == request.FormValue("client_secret") && a[2] == request.FormValue("username") && a[3] == request.FormValue("password"));
             if (!known) return Error(401, "invalid_client");
             var token = Guid.NewGuid().ToString("N");
             tokens.Add(token);
-            Logins.Add(form["username"]);
+            Logins.Add(request.FormValue("username"));
             return Json(200, new JObject { ["access_token"] = token, ["token_type"] = "bearer", ["expires_in"] = 3600 });
         }
 

@@ -106,7 +106,7 @@ namespace SerproTalroLixApi
             try { texto = Encoding.UTF8.GetString(Convert.FromBase64String(credenciais)); }
             catch (FormatException) { texto = ""; }
 
-            if (Valor(LerParametros(request.Body), "grant_type") != "client_credentials")
+            if (request.FormValue("grant_type") != "client_credentials")
                 return ErroToken("unsupported_grant_type", "grant_type deve ser client_credentials");
             if (texto != _consumerKey + ":" + _consumerSecret)
                 return ErroToken("invalid_client", "Consumer key ou consumer secret inválidos");
@@ -137,18 +137,18 @@ namespace SerproTalroLixApi
 
             var servico = (string)mensagem["servico"] ?? "";
             var caminho = servico.Split('?')[0];
-            var parametros = LerParametros(servico.Contains("?") ? servico.Substring(servico.IndexOf('?') + 1) : "");
+            var consulta = servico.Contains("?") ? servico.Substring(servico.IndexOf('?') + 1) : "";
             var dados = mensagem["dados"] as JObject;
 
             switch (caminho)
             {
-                case "/cotacaoDolar": return CotacaoDolar(Valor(parametros, "dataCotacao"));
+                case "/cotacaoDolar": return CotacaoDolar(LocalRequest.Parametro(consulta, "dataCotacao"));
                 case "/viajante/cota": return Cota(ambiente, dados);
                 case "/venda": return Vender(ambiente, dados);
-                case "/venda/entrega": return Entregar(ambiente, Valor(parametros, "idVenda"));
-                case "/venda/cancelamento": return Cancelar(ambiente, Valor(parametros, "idVenda"));
+                case "/venda/entrega": return Entregar(ambiente, LocalRequest.Parametro(consulta, "idVenda"));
+                case "/venda/cancelamento": return Cancelar(ambiente, LocalRequest.Parametro(consulta, "idVenda"));
                 case "/venda/devolucaoParcial": return DevolverParcial(ambiente, dados);
-                case "/venda/devolucaoTotal": return DevolverTotal(ambiente, Valor(parametros, "idVenda"));
+                case "/venda/devolucaoTotal": return DevolverTotal(ambiente, LocalRequest.Parametro(consulta, "idVenda"));
                 default: return Erro(404, 903, "Serviço não encontrado: " + caminho);
             }
         }
@@ -339,26 +339,6 @@ namespace SerproTalroLixApi
             venda.DevolucaoTotal = DateTime.Now;
             return Json(200, new JObject { ["dataHoraDevolucaoTotal"] = venda.DevolucaoTotal.Value.ToString("s") });
         }
-
-        /// <summary>
-        /// Name/value pairs of a query or form body (System.Web is kept out: under Mono it takes over
-        /// the configuration of the process that hosts the stand-in).
-        /// </summary>
-        private static Dictionary<string, string> LerParametros(string texto)
-        {
-            var parametros = new Dictionary<string, string>();
-            foreach (var par in (texto ?? "").Split('&').Where(p => p.Length > 0))
-            {
-                var partes = par.Split(new[] { '=' }, 2);
-                var nome = Uri.UnescapeDataString(partes[0].Replace('+', ' '));
-                if (!parametros.ContainsKey(nome))
-                    parametros[nome] = partes.Length > 1 ? Uri.UnescapeDataString(partes[1].Replace('+', ' ')) : null;
-            }
-            return parametros;
-        }
-
-        private static string Valor(Dictionary<string, string> parametros, string nome) =>
-            parametros.TryGetValue(nome, out var valor) ? valor : null;
 
         private static bool CpfValido(string cpf)
         {

@@ -9,7 +9,6 @@ using System.Collections.Generic;
 using System.Linq;
 using System.Security.Cryptography;
 using System.Text;
-using System.Web;
 
 namespace TalsaRoApi
 {
@@ -34,17 +33,16 @@ namespace TalsaRoApi
             if (request.Method != "POST" || request.Path.TrimEnd('/') != "/autenticacao/oauth/token")
                 return Erro(404, "not_found", "No handler for " + request.Path);
 
-            var form = HttpUtility.ParseQueryString(request.Body);
             var auth = request.Header("Authorization") ?? "";
             var cliente = auth.StartsWith("Basic ") ? Encoding.UTF8.GetString(Convert.FromBase64String(auth.Substring(6))) : null;
-            if (cliente == null || cliente != form["client_id"] + ":" + form["client_secret"])
+            if (cliente == null || cliente != request.FormValue("client_id") + ":" + request.FormValue("client_secret"))
                 return Erro(401, "invalid_client", "Bad client credentials");
-            if (form["grant_type"] != "password")
-                return Erro(400, "unsupported_grant_type", "Unsupported grant type: " + form["grant_type"]);
+            if (request.FormValue("grant_type") != "password")
+                return Erro(400, "unsupported_grant_type", "Unsupported grant type: " + request.FormValue("grant_type"));
 
             string senha;
-            lock (senhas) senhas.TryGetValue(form["username"] ?? "", out senha);
-            if (senha == null || senha != form["password"])
+            lock (senhas) senhas.TryGetValue(request.FormValue("username") ?? "", out senha);
+            if (senha == null || senha != request.FormValue("password"))
                 return Erro(400, "invalid_grant", "Bad credentials");
 
             return LocalResponse.Text(200, new JObject
