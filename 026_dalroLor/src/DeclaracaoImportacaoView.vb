@@ -1,8 +1,8 @@
-Imports TalneTix.Negocios
+Imports Mivorio.Empresarial.Negocios
 Imports AutoMapper
-Imports TalneTix.Design
-Imports TalneTix.Design.ViewModels
-Imports TalneTix.Utilitarios
+Imports Mivorio.Empresarial.Design
+Imports Mivorio.Empresarial.Design.ViewModels
+Imports Mivorio.Empresarial.Utilitarios
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class DeclaracaoImportacaoView

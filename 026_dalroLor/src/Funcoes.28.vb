@@ -3,15 +3,15 @@ Imports System.IO
 Imports System.Windows.Media.Animation
 Imports ADODB
 Imports AutoMapper
-Imports TalneTix.BD
-Imports TalneTix.Entities
-Imports TalneTix.IntegracaoBigData
-Imports TalneTix.Negocios
-Imports TalneTix.Repositorio
-Imports TalneTix.Repositorio.Repositorios
-Imports TalneTix.UI
-Imports TalneTix.UI.Converters
-Imports TalneTix.UI.Util
+Imports Mivorio.Empresarial.BD
+Imports Mivorio.Empresarial.Entities
+Imports Mivorio.Empresarial.IntegracaoBigData
+Imports Mivorio.Empresarial.Negocios
+Imports Mivorio.Empresarial.Repositorio
+Imports Mivorio.Empresarial.Repositorio.Repositorios
+Imports Mivorio.Empresarial.UI
+Imports Mivorio.Empresarial.UI.Converters
+Imports Mivorio.Empresarial.UI.Util
 Imports Mivorio.Frm_Base
 Imports Mivorio.ViaCep
 
@@ -297,7 +297,7 @@ Partial Public Module Funcoes
 
         Try
 
-            Dim ValorRetorno As T = TalneTix.DBO.RepositorioBaseEmpresarial.ObterInstancia.BuscarPorQuery(Of T)(Sql)
+            Dim ValorRetorno As T = Mivorio.Empresarial.DBO.RepositorioBaseEmpresarial.ObterInstancia.BuscarPorQuery(Of T)(Sql)
 
             RetornarValorSql = If(ValorRetorno Is Nothing, ValorPadrao, ValorRetorno)
 

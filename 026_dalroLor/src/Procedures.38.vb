@@ -5,7 +5,7 @@ Imports System.Drawing.Printing
 Imports Newtonsoft.Json
 Imports nMivorio.Feed
 Imports System.Net.Mail
-Imports TalneTix.Utilitarios
+Imports Mivorio.Empresarial.Utilitarios
 Imports System.Data.SqlClient
 Imports System.Reflection
 

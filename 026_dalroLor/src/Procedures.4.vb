@@ -3,14 +3,14 @@ Imports System.Security.Cryptography
 Imports ADODB
 Imports CrystalDecisions.CrystalReports.Engine
 Imports Microsoft.Win32
-Imports TalneTix.BD
-Imports TalneTix.IntegracaoBigData
-Imports TalneTix.Negocios
-Imports TalneTix.Utilitarios
+Imports Mivorio.Empresarial.BD
+Imports Mivorio.Empresarial.IntegracaoBigData
+Imports Mivorio.Empresarial.Negocios
+Imports Mivorio.Empresarial.Utilitarios
 Imports Mivorio.Empresaria.DBO
 Imports System.Threading.Thread
 Imports System.Drawing.Printing
-Imports TalneTix.Repositorio
+Imports Mivorio.Empresarial.Repositorio
 
 
 Partial Public Module Procedures

@@ -1,6 +1,6 @@
 Imports Mivorio.MercosMobile
 Imports System.Net.Http
-Imports TalneTix.Entities.Enumerators
+Imports Mivorio.Empresarial.Entities.Enumerators
 Imports System.Management
 Imports Microsoft.Win32
 Imports DirectShowLib

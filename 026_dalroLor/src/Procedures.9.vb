@@ -1,4 +1,4 @@
-Imports TalneTix.Utilitarios.FuncoesV2
+Imports Mivorio.Empresarial.Utilitarios.FuncoesV2
 
 Imports CrystalDecisions.CrystalReports.Engine
 

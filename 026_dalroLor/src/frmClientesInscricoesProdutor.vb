@@ -1,9 +1,9 @@
 Imports System.ComponentModel
 Imports System.Text
-Imports TalneTix.BD
-Imports TalneTix.Utilitarios
-Imports TalneTix.DBO
-Imports TalneTix
+Imports Mivorio.Empresarial.BD
+Imports Mivorio.Empresarial.Utilitarios
+Imports Mivorio.Empresarial.DBO
+Imports Mivorio.Empresarial
 
 Public Class frmClientesInscricoesProdutor
     Dim estado As String

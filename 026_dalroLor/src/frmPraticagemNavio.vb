@@ -1,5 +1,5 @@
 Imports ADODB
-Imports TalneTix.Utilitarios
+Imports Mivorio.Empresarial.Utilitarios
 
 Public Class frmPraticagemNavio
 

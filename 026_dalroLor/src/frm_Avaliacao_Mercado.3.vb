@@ -1,5 +1,5 @@
 Imports ADODB
-Imports TalneTix
+Imports Mivorio.Empresarial
 Partial Public Class frm_Avaliacao_Mercado
     Inherits System.Windows.Forms.Form
 

@@ -4,14 +4,14 @@ Imports CrystalDecisions.Shared
 Imports System.Data.SqlClient
 Imports System.Net.Mail
 Imports nMivorio.TabOrder.TabOrderManager
-Imports TalneTix.BD
-Imports TalneTix.BD.BDExecute
-Imports TalneTix.CalculosEmpresarial
-Imports TalneTix.Entities
-Imports TalneTix.FuncoesBasicasEmpresarial
-Imports TalneTix.Negocios
-Imports TalneTix.Repositorio
-Imports TalneTix.IntegracaoBigData
+Imports Mivorio.Empresarial.BD
+Imports Mivorio.Empresarial.BD.BDExecute
+Imports Mivorio.Empresarial.CalculosEmpresarial
+Imports Mivorio.Empresarial.Entities
+Imports Mivorio.Empresarial.FuncoesBasicasEmpresarial
+Imports Mivorio.Empresarial.Negocios
+Imports Mivorio.Empresarial.Repositorio
+Imports Mivorio.Empresarial.IntegracaoBigData
 
 Partial Class frm_CME
     Inherits System.Windows.Forms.Form

@@ -1,5 +1,5 @@
 Imports ADODB
-Imports TalneTix.Negocios.Faturamento.Contratos
+Imports Mivorio.Empresarial.Negocios.Faturamento.Contratos
 
 
 Partial Public Class frm_Contratos_Gestao_Valores_Fixos

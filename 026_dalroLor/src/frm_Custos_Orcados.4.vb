@@ -2,9 +2,9 @@ Imports System.ComponentModel
 Imports ADODB
 Imports System.Reflection
 Imports Ninject
-Imports TalneTix.BD
-Imports TalneTix.Negocios
-Imports TalneTix.Negocios.Contabilidade.OrcadoRealizado
+Imports Mivorio.Empresarial.BD
+Imports Mivorio.Empresarial.Negocios
+Imports Mivorio.Empresarial.Negocios.Contabilidade.OrcadoRealizado
 Imports nMivorio.TabOrder
 
 Partial Public Class frm_Custos_Orcados

@@ -3,9 +3,9 @@
 Imports System.Data.OleDb
 Imports System.ComponentModel
 Imports ADODB
-Imports TalneTix.VO
+Imports Mivorio.Empresarial.VO
 Imports Ninject
-Imports TalneTix.Negocios.Empresas.AdequacaoRamoAtividade
+Imports Mivorio.Empresarial.Negocios.Empresas.AdequacaoRamoAtividade
 
 
 #End Region
@@ -269,7 +269,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
             validarFiliaisCarteiraPagamento = Funcoes.retornarValorConsulta(Of Boolean)("SELECT X_VALIDAR_CLIENTES_FILIAL FROM TBL_CONFIGURACOES_PADRAO_SISTEMA", False, False)
             ' The database context comes from the Ninject kernel, and the service is bound to the
             ' current company code at creation.
-            _contextoIoC = TalneTix.Negocios.IoC.Kernel.[Get](Of TalneTix.BD.BancoContexto)()
+            _contextoIoC = Mivorio.Empresarial.Negocios.IoC.Kernel.[Get](Of Mivorio.Empresarial.BD.BancoContexto)()
             ' A company change while the form is open is not seen by this service, because the
             ' code is captured only here.
             _adequacaoRamoAtividadeServico = New AdequacaoRamoAtividadeServico(_contextoIoC, Codigo_Empresa)

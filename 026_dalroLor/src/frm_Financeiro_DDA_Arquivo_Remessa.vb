@@ -1,14 +1,14 @@
 Imports ADODB
-Imports TalneTix.BD
-Imports TalneTix.Entities
-Imports TalneTix.Entities.enumerador
-Imports TalneTix.Negocios
-Imports TalneTix.Negocios.Cadastros
-Imports TalneTix.Negocios.Financeiro
-Imports TalneTix.Repositorio
-Imports TalneTix.Repositorio.Financeiro
-Imports TalneTix.Utilitarios
-Imports TalneTix.Entities.enumerador.Financeiro.DDA.TipoServico
+Imports Mivorio.Empresarial.BD
+Imports Mivorio.Empresarial.Entities
+Imports Mivorio.Empresarial.Entities.enumerador
+Imports Mivorio.Empresarial.Negocios
+Imports Mivorio.Empresarial.Negocios.Cadastros
+Imports Mivorio.Empresarial.Negocios.Financeiro
+Imports Mivorio.Empresarial.Repositorio
+Imports Mivorio.Empresarial.Repositorio.Financeiro
+Imports Mivorio.Empresarial.Utilitarios
+Imports Mivorio.Empresarial.Entities.enumerador.Financeiro.DDA.TipoServico
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
@@ -103,7 +103,7 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
     Private Bs_Titulos As New BindingSource
     Private Dt_Adapter As OleDb.OleDbDataAdapter
     Private Mensagem As String = ""
-    Private _configuracoesFinanceiro As New TalneTix.Entities.Financeiro.ConfiguracoesFinanceiro
+    Private _configuracoesFinanceiro As New Mivorio.Empresarial.Entities.Financeiro.ConfiguracoesFinanceiro
     ''' <summary>
     ''' These services are Nothing until assigned. Calling a member on one before then raises a
     ''' NullReferenceException.

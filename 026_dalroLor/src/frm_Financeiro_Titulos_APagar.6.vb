@@ -2,18 +2,18 @@ Imports ADODB
 Imports CrystalDecisions.CrystalReports.Engine
 Imports CrystalDecisions.ReportSource
 Imports CrystalDecisions.Shared
-Imports TalneTix.BD.Conexao
-Imports TalneTix.Entities
-Imports TalneTix.Entities.Generico
-Imports TalneTix.Entities.Repositorio
-Imports TalneTix.Negocios
-Imports TalneTix.Negocios.Faturamento
-Imports TalneTix.Negocios.Financeiro
-Imports TalneTix.Utilitarios
+Imports Mivorio.Empresarial.BD.Conexao
+Imports Mivorio.Empresarial.Entities
+Imports Mivorio.Empresarial.Entities.Generico
+Imports Mivorio.Empresarial.Entities.Repositorio
+Imports Mivorio.Empresarial.Negocios
+Imports Mivorio.Empresarial.Negocios.Faturamento
+Imports Mivorio.Empresarial.Negocios.Financeiro
+Imports Mivorio.Empresarial.Utilitarios
 Imports Newtonsoft.Json
-Imports TalneTix.Negocios.GeradorCodigoBarrasHelper
+Imports Mivorio.Empresarial.Negocios.GeradorCodigoBarrasHelper
 Imports Mivorio.Facilitador.DominioFinanceiro
-Imports TalneTix.DBO
+Imports Mivorio.Empresarial.DBO
 
 Partial Public Class frm_Financeiro_Titulos_APagar
     Inherits System.Windows.Forms.Form
@@ -54,7 +54,7 @@ Partial Public Class frm_Financeiro_Titulos_APagar
             ' The date is worked out from the source entry. It becomes both DT_EMISSAO and
             ' DT_LANCAMENTO of the copy. The literal is built day-first (dd/MM/yyyy), so the CAST
             ' only gives the right date when the server session reads dates as day-month-year.
-            Dim Dt_Lancamento = New LancamentoServico(Of TalneTix.Entities.Financeiro.TituloPagar)(RepositorioBaseEmpresarial.ObterInstancia, lbl_Cod.Text).RetornarDataEmissaoConformePeriodoContabil()
+            Dim Dt_Lancamento = New LancamentoServico(Of Mivorio.Empresarial.Entities.Financeiro.TituloPagar)(RepositorioBaseEmpresarial.ObterInstancia, lbl_Cod.Text).RetornarDataEmissaoConformePeriodoContabil()
 
             frm_Principal.st_Status.Text = "Aguarde... Copiando Registro."
             Application.DoEvents()

@@ -108,7 +108,7 @@ Partial Public Class frm_Importar_Lancamentos
     Private PermiteAlterarVendedor As Boolean = False
     Private Cod_Almoxarifado_Padrao As String = ""
     Private Ds_Almoxarifado_Padrao As String = ""
-    Private repositorio As RepositorioBase = New RepositorioBase
+    Private repositorio As DBO.RepositorioBase = New DBO.RepositorioBase
     Dim MaterialRepositorio As MaterialRepositorio = New MaterialRepositorio(RepositorioBaseEmpresarial.ObterInstancia)
     Dim AlmoxarifadoRepositorio As AlmoxarifadoRepositorio = New AlmoxarifadoRepositorio
     Dim _codigoItemEnderecoEntrega As Integer = 0

@@ -1,13 +1,13 @@
 Imports ADODB
-Imports TalneTix
-Imports TalneTix.BD
-Imports TalneTix.Entities
-Imports TalneTix.Entities.Faturamento
-Imports TalneTix.Entities.Excecoes
-Imports TalneTix.DBO
-Imports TalneTix.Negocios.Faturamento
-Imports TalneTix.Enumerador
-Imports TalneTix.Servico.RegrasImpostoServico
+Imports Mivorio.Empresarial
+Imports Mivorio.Empresarial.BD
+Imports Mivorio.Empresarial.Entities
+Imports Mivorio.Empresarial.Entities.Faturamento
+Imports Mivorio.Empresarial.Entities.Excecoes
+Imports Mivorio.Empresarial.DBO
+Imports Mivorio.Empresarial.Negocios.Faturamento
+Imports Mivorio.Empresarial.Enumerador
+Imports Mivorio.Empresarial.Servico.RegrasImpostoServico
 
 Partial Public Class frm_Notas_Faturamento
     Inherits System.Windows.Forms.Form

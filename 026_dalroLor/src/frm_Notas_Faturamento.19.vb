@@ -1,6 +1,6 @@
 Imports System.ComponentModel
 Imports ADODB
-Imports TalneTix.Utilitarios.Enums.Faturamento
+Imports Mivorio.Empresarial.Utilitarios.Enums.Faturamento
 Imports dalroLor.ConexaoBd
 Imports dalroLor.DevProcedures
 Imports dalroLor.Financeiro

@@ -1,14 +1,14 @@
 Imports System.Data.SqlClient
 Imports System.Globalization
 Imports ADODB
-Imports TalneTix.DBO.Empresarial
-Imports TalneTix.BD.Empresarial
-Imports TalneTix.Negocios.Empresarial
-Imports TalneTix.Utilitarios.Empresarial
-Imports TalneTix.TalsaRo
-Imports TalneTix.UI.Empresarial
+Imports Mivorio.Empresarial.DBO.Empresarial
+Imports Mivorio.Empresarial.BD.Empresarial
+Imports Mivorio.Empresarial.Negocios.Empresarial
+Imports Mivorio.Empresarial.Utilitarios.Empresarial
+Imports Mivorio.Empresarial.TalsaRo
+Imports Mivorio.Empresarial.UI.Empresarial
 Imports System.Windows.Forms
-Imports TalneTix.Entities.Empresarial
+Imports Mivorio.Empresarial.Entities.Empresarial
 
 Partial Public Class frm_Notas_Faturamento_Dinamico
     Inherits System.Windows.Forms.Form

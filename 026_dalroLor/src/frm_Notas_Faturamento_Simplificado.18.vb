@@ -1,4 +1,4 @@
-Imports TalneTix.Design
+Imports Mivorio.Empresarial.Design
 Imports System.Windows.Forms
 Imports System.Text
 Imports ADODB

@@ -3,7 +3,7 @@
 Imports CrystalDecisions.CrystalReports.Engine
 Imports CrystalDecisions.Shared
 Imports nMivorio.TabOrder
-Imports TalneTix.Entities
+Imports Mivorio.Empresarial.Entities
 Imports Mivorio.ViaCep
 Imports Mivorio.Empresaria.DBO
 Imports nMivorio.Shared.Extensions

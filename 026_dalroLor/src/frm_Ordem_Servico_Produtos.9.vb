@@ -1,7 +1,7 @@
 Imports ADODB
 Imports Ninject
-Imports TalneTix.Bibliotecas
-Imports TalneTix.Repositorio.Faturamentos
+Imports Mivorio.Empresarial.Bibliotecas
+Imports Mivorio.Empresarial.Repositorio.Faturamentos
 
 Partial Public Class frm_Ordem_Servico_Produtos
     Inherits System.Windows.Forms.Form
@@ -268,7 +268,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
     ''' re-enables them, so it relies on them starting enabled.
     ''' </summary>
     Private Sub HabilitarLoteAlmoxarifado()
-        Dim dadosEmpresa = TalneTix.DBO.RepositorioBaseEmpresarial.ObterInstancia.BuscarPorQuery($"SELECT X_USA_CONTROLE_ALMOXARIFADO, X_USA_CONTROLE_LOTES FROM TBL_EMPRESAS WHERE CD_EMPRESA = { Variaveis.Codigo_Empresa }")
+        Dim dadosEmpresa = Mivorio.Empresarial.DBO.RepositorioBaseEmpresarial.ObterInstancia.BuscarPorQuery($"SELECT X_USA_CONTROLE_ALMOXARIFADO, X_USA_CONTROLE_LOTES FROM TBL_EMPRESAS WHERE CD_EMPRESA = { Variaveis.Codigo_Empresa }")
 
         If dadosEmpresa.X_USA_CONTROLE_ALMOXARIFADO = False Then
             txtAlmoxarifado.Enabled = False
@@ -309,7 +309,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
                 Panel9.Visible = False
             End If
 
-            _buscaFaturamentoServico = New BuscaFaturamentoServico(TalneTix.Negocios.IoC.Kernel.Get(Of TalneTix.BD.BancoContexto)())
+            _buscaFaturamentoServico = New BuscaFaturamentoServico(Mivorio.Empresarial.Negocios.IoC.Kernel.Get(Of Mivorio.Empresarial.BD.BancoContexto)())
             _repositorioFaturamento = New FaturamentoRepositorio()
 
         Catch Ex As Exception

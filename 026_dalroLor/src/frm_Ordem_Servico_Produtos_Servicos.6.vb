@@ -3,7 +3,7 @@ Imports dalroLor.Funcoes
 Imports dalroLor.Procedures
 Imports dalroLor.ConexaoBd
 Imports dalroLor.Variaveis
-Imports TalneTix.Utilitarios
+Imports Mivorio.Empresarial.Utilitarios
 
 Partial Public Class frm_Ordem_Servico_Produtos_Servicos
     Inherits System.Windows.Forms.Form

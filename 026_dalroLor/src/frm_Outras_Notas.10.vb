@@ -1,8 +1,8 @@
-Imports TalneTix.BD
-Imports TalneTix.Entities
-Imports TalneTix.Entities.Faturamento
-Imports TalneTix.Repositorio.Faturamentos
-Imports TalneTix.Repositorio.Faturamentos.OutrasNotas
+Imports Mivorio.Empresarial.BD
+Imports Mivorio.Empresarial.Entities
+Imports Mivorio.Empresarial.Entities.Faturamento
+Imports Mivorio.Empresarial.Repositorio.Faturamentos
+Imports Mivorio.Empresarial.Repositorio.Faturamentos.OutrasNotas
 
 Partial Public Class frm_Outras_Notas
     Inherits System.Windows.Forms.Form

@@ -1,15 +1,15 @@
 Imports nMivorio.Tools
 Imports nMivorio.Utils.Extensions
 Imports Newtonsoft.Json
-Imports TalneTix.Negocios.Interfaces
-Imports TalneTix.Design.ViewModels
-Imports TalneTix.DBO
-Imports TalneTix.UI.Formularios
-Imports TalneTix.Utilitarios
-Imports TalneTix.Utilitarios.Enums
-Imports TalneTix.Utilitarios.Enums.Faturamento
-Imports TalneTix.BD
-Imports TalneTix.BD.Tabelas
+Imports Mivorio.Empresarial.Negocios.Interfaces
+Imports Mivorio.Empresarial.Design.ViewModels
+Imports Mivorio.Empresarial.DBO
+Imports Mivorio.Empresarial.UI.Formularios
+Imports Mivorio.Empresarial.Utilitarios
+Imports Mivorio.Empresarial.Utilitarios.Enums
+Imports Mivorio.Empresarial.Utilitarios.Enums.Faturamento
+Imports Mivorio.Empresarial.BD
+Imports Mivorio.Empresarial.BD.Tabelas
 Partial Public Class frm_Outras_Notas
     Inherits System.Windows.Forms.Form
 
@@ -167,7 +167,7 @@ Partial Public Class frm_Outras_Notas
 
     Private Function DocumentoOrigem() As Integer?
 
-        Return RepositorioBaseEmpresarial.ObterInstancia.BuscarPorQueryGerador(Of TalneTix.Dominio.Entidades.NotasEmitidas)(Convert.ToInt32(lbl_Cod.Text)).cdOrigemDados
+        Return RepositorioBaseEmpresarial.ObterInstancia.BuscarPorQueryGerador(Of Mivorio.Empresarial.Dominio.Entidades.NotasEmitidas)(Convert.ToInt32(lbl_Cod.Text)).cdOrigemDados
 
     End Function
 
@@ -175,13 +175,13 @@ Partial Public Class frm_Outras_Notas
 
         ' A missing return status becomes 0. DocumentoStatus and DocumentoOrigem can instead
         ' return Nothing.
-        Return If(RepositorioBaseEmpresarial.ObterInstancia.BuscarPorQueryGerador(Of TalneTix.Dominio.Entidades.NotasEmitidas)(Convert.ToInt32(lbl_Cod.Text)).cdStatusNfeRetorno, 0)
+        Return If(RepositorioBaseEmpresarial.ObterInstancia.BuscarPorQueryGerador(Of Mivorio.Empresarial.Dominio.Entidades.NotasEmitidas)(Convert.ToInt32(lbl_Cod.Text)).cdStatusNfeRetorno, 0)
 
     End Function
 
     Private Function DocumentoStatus() As Integer?
 
-        Return RepositorioBaseEmpresarial.ObterInstancia.BuscarPorQueryGerador(Of TalneTix.Dominio.Entidades.NotasEmitidas)(Convert.ToInt32(lbl_Cod.Text)).cdStatus
+        Return RepositorioBaseEmpresarial.ObterInstancia.BuscarPorQueryGerador(Of Mivorio.Empresarial.Dominio.Entidades.NotasEmitidas)(Convert.ToInt32(lbl_Cod.Text)).cdStatus
 
     End Function
 

@@ -1,13 +1,13 @@
 Imports ADODB
 Imports CrystalDecisions.CrystalReports.Engine
-Imports TalneTix.BD
-Imports TalneTix.Entities
-Imports TalneTix.Entities.AbstractEntity
-Imports TalneTix.Entities.EntityServiceFactory
-Imports TalneTix.Entities.ModelDAO
-Imports TalneTix.Entities.ModelDAO.Impl
-Imports TalneTix.Utilitarios
-Imports TalneTix.Utilitarios.Enums.Faturamento
+Imports Mivorio.Empresarial.BD
+Imports Mivorio.Empresarial.Entities
+Imports Mivorio.Empresarial.Entities.AbstractEntity
+Imports Mivorio.Empresarial.Entities.EntityServiceFactory
+Imports Mivorio.Empresarial.Entities.ModelDAO
+Imports Mivorio.Empresarial.Entities.ModelDAO.Impl
+Imports Mivorio.Empresarial.Utilitarios
+Imports Mivorio.Empresarial.Utilitarios.Enums.Faturamento
 Imports Mivorio.MercosMobile.Model
 Imports Mivorio.PequenasEmpresas.DocumentosEletronicos
 
@@ -21,7 +21,7 @@ Partial Public Class frm_Outras_Notas
         Try
             ' Shows the description of every EFinalidadeNFe value, one per line, in ascending
             ' value order.
-            MsgBox(String.Join(Environment.NewLine, [Enum].GetValues(GetType(EFinalidadeNFe)).Cast(Of EFinalidadeNFe)().Select(Function(v) TalneTix.Utilitarios.UtilitarioEnumerador.BuscarDescricaoEnumerador(v))), MsgBoxStyle.Information, My.Application.Info.Title)
+            MsgBox(String.Join(Environment.NewLine, [Enum].GetValues(GetType(EFinalidadeNFe)).Cast(Of EFinalidadeNFe)().Select(Function(v) Mivorio.Empresarial.Utilitarios.UtilitarioEnumerador.BuscarDescricaoEnumerador(v))), MsgBoxStyle.Information, My.Application.Info.Title)
 
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, ex)
@@ -207,7 +207,7 @@ Partial Public Class frm_Outras_Notas
 
             ' Only the exact text "ENTRADA" gives the return-note origin. Any other label text,
             ' including empty, gives the product/service origin.
-            Dim cod_origem = CType(IIf(lbl_Operacao.Text = "ENTRADA", TalneTix.Enumerador.OrigemContabilizacao.NotaFiscalDevolucao, TalneTix.Enumerador.OrigemContabilizacao.NotaFiscalProdutoPrestacaoServicos), TalneTix.Enumerador.OrigemContabilizacao)
+            Dim cod_origem = CType(IIf(lbl_Operacao.Text = "ENTRADA", Mivorio.Empresarial.Enumerador.OrigemContabilizacao.NotaFiscalDevolucao, Mivorio.Empresarial.Enumerador.OrigemContabilizacao.NotaFiscalProdutoPrestacaoServicos), Mivorio.Empresarial.Enumerador.OrigemContabilizacao)
 
             Dim objContabilizacao As jalneMex.Contabilizacao.Contabilizacao =
                 New jalneMex.Contabilizacao.Contabilizacao(CnBanco, cod_origem, ToInteger(lbl_Cod.Text, 0))

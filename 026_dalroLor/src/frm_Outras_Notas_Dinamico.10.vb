@@ -3,7 +3,7 @@ Imports ADODB
 Imports System.ComponentModel
 Imports System.Data.SqlClient
 Imports System.Windows.Forms
-Imports TalneTix.Servico.DocumentosEdoc
+Imports Mivorio.Empresarial.Servico.DocumentosEdoc
 
 Partial Public Class frm_Outras_Notas_Dinamico
     Inherits System.Windows.Forms.Form

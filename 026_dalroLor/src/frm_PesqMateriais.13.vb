@@ -1,12 +1,12 @@
 Imports System.IO
 Imports CrystalDecisions.Shared
-Imports TalneTix.Utilitarios
-Imports TalneTix.Bibliotecas
-Imports TalneTix.Negocios
-Imports TalneTix.UI
+Imports Mivorio.Empresarial.Utilitarios
+Imports Mivorio.Empresarial.Bibliotecas
+Imports Mivorio.Empresarial.Negocios
+Imports Mivorio.Empresarial.UI
 Imports System.Reflection
-Imports TalneTix.Repositorio
-Imports Entities = TalneTix.Entities
+Imports Mivorio.Empresarial.Repositorio
+Imports Entities = Mivorio.Empresarial.Entities
 
 Partial Public Class frm_PesqMateriais
     Inherits System.Windows.Forms.Form

@@ -1,5 +1,5 @@
 Imports System.ComponentModel
-Imports TalneTix.Entities.Faturamento.Parametros
+Imports Mivorio.Empresarial.Entities.Faturamento.Parametros
 
 Partial Public Class frm_Pre_Venda
     Inherits System.Windows.Forms.Form
@@ -150,7 +150,7 @@ Partial Public Class frm_Pre_Venda
 
     Public Function PreencherObjetoValidarFormaPagamento() As RetornoValidacaoFormaPagamento
 
-        Dim lanc As New TalneTix.Entities.Faturamento.PreVenda.PreVenda
+        Dim lanc As New Mivorio.Empresarial.Entities.Faturamento.PreVenda.PreVenda
         lanc.ValorDesconto = CDbl(txt_VlDesconto.Text)
         lanc.CodigoEntidade = If(IsNumeric(txt_Cliente.Text), txt_Cliente.Text, 0)
         lanc.ValorMateriais = CDec(ed_VlProdutos.Text)
@@ -159,17 +159,17 @@ Partial Public Class frm_Pre_Venda
         lanc.CodigoFormaPagamento = Convert.ToInt32(txt_FrPagto.Text)
         lanc.Codigo = If(IsNumeric(txt_Codigo.Text), Convert.ToInt32(txt_Codigo.Text), 0)
 
-        Me._lancamentoValidacoes = New TalneTix.Negocios.Faturamento.LancamentoFormaPagamentoValidacoesServico(
+        Me._lancamentoValidacoes = New Mivorio.Empresarial.Negocios.Faturamento.LancamentoFormaPagamentoValidacoesServico(
                                                                                                     Repositorio,
-                                                                                                    TalneTix.Entities.Faturamento.OrigemPagamento.PreVenda,
+                                                                                                    Mivorio.Empresarial.Entities.Faturamento.OrigemPagamento.PreVenda,
                                                                                                      lanc
                                                                                                      )
 
         Dim objetoRetorno = New RetornoValidacaoFormaPagamento() With {
                     .Lancamento = lanc,
-                    .OrigemPagamento = TalneTix.Entities.Faturamento.OrigemPagamento.PreVenda,
+                    .OrigemPagamento = Mivorio.Empresarial.Entities.Faturamento.OrigemPagamento.PreVenda,
                     .CodigoUsuarioLogado = Variaveis.Codigo_Usuario,
-                    .Operacao = TalneTix.Entities.Faturamento.Enumeradores.OperacaoLancamento.Inclusao
+                    .Operacao = Mivorio.Empresarial.Entities.Faturamento.Enumeradores.OperacaoLancamento.Inclusao
                 }
 
         Return objetoRetorno

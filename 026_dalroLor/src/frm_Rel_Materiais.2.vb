@@ -1,10 +1,10 @@
-Imports TalneTix.BD.RegraNegocio
-Imports TalneTix.Entities
-Imports TalneTix.BD
-Imports TalneTix.BD.AuxiLoja
+Imports Mivorio.Empresarial.BD.RegraNegocio
+Imports Mivorio.Empresarial.Entities
+Imports Mivorio.Empresarial.BD
+Imports Mivorio.Empresarial.BD.AuxiLoja
 Imports nMivorio.TabOrder
-Imports TalneTix.Repositorio.Cadastros
-Imports TalneTix.Repositorio.FilialRepositorio
+Imports Mivorio.Empresarial.Repositorio.Cadastros
+Imports Mivorio.Empresarial.Repositorio.FilialRepositorio
 
 Partial Public Class frm_Rel_Materiais
     Inherits System.Windows.Forms.Form
@@ -21,7 +21,7 @@ Partial Public Class frm_Rel_Materiais
     Private TOrder As New TabOrderManager(Me)
 
     Private _entidadeRepositorio As New EntidadeRepositorio
-    Private _filialRepositorio As New TalneTix.Repositorio.FilialRepositorio.FilialRepositorio
+    Private _filialRepositorio As New Mivorio.Empresarial.Repositorio.FilialRepositorio.FilialRepositorio
 
     ''' <summary>
     ''' Shared, so one value serves every instance of this form and outlives each form.

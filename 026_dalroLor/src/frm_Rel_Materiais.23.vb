@@ -2,7 +2,7 @@ Imports ADODB
 Imports System.Text
 Imports nMivorio.TabOrder
 Imports System.ComponentModel
-Imports TalneTix.Entities
+Imports Mivorio.Empresarial.Entities
 Imports System.Windows.Forms.DataVisualization.Charting
 Partial Public Class frm_Rel_Materiais
     Inherits System.Windows.Forms.Form

@@ -1,11 +1,11 @@
 Imports ADODB
 Imports System.Data.SqlClient
-Imports TalneTix
-Imports TalneTix.DBO
-Imports TalneTix.Design.ViewModels
-Imports TalneTix.Repositorio
-Imports TalneTix.Repositorio.Materiais
-Imports TalneTix.Design
+Imports Mivorio.Empresarial
+Imports Mivorio.Empresarial.DBO
+Imports Mivorio.Empresarial.Design.ViewModels
+Imports Mivorio.Empresarial.Repositorio
+Imports Mivorio.Empresarial.Repositorio.Materiais
+Imports Mivorio.Empresarial.Design
 Imports Ninject
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frm_Requisicao_Itens
@@ -143,7 +143,7 @@ Partial Public Class frm_Requisicao_Itens
     Public X_Retornou_Pesquisa_Produto As Boolean
 
 
-    Private Repositorio As RepositorioBase
+    Private Repositorio As DBO.RepositorioBase
 
     Private DescontoDigitado As Boolean
     ''' <summary>

@@ -1,4 +1,4 @@
-Imports TalneTix.Negocios.Unimake.Nfe.DTo
+Imports Mivorio.Empresarial.Negocios.Unimake.Nfe.DTo
 
 Partial Public Class nfe
 
