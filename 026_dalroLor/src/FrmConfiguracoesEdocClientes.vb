@@ -620,7 +620,7 @@ Public Class frmConfiguracoesEdocClientes
 
             tabOrderManager.SetTabOrder(TabOrderManager.TabScheme.AcrossFirst)
 
-            Repositorio = New RepositorioBase()
+            Repositorio = New Mivorio.Empresarial.Repositorio.RepositorioBase()
             _contexto = IoC.Kernel.[Get](Of BancoContexto)()
 
             Call Get_Permissao_Usuario(_tbPermissoes, Me)

@@ -168,7 +168,7 @@ Public Class FrmDetalhamentoComissaoPedidos
         End If
 
         If Not _validacaoProviderError.ValidarProvider Then
-            MsgBox("Existem Campos que ainda não Foram Validados. Favor Corrigir!", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, Application.Info.Title)
+            MsgBox("Existem Campos que ainda não Foram Validados. Favor Corrigir!", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, My.Application.Info.Title)
             Seta_Foco_Erro(frm_Principal.ErrorProvider, Me)
             Return False
         End If
@@ -224,7 +224,7 @@ Public Class FrmDetalhamentoComissaoPedidos
     Private Sub Excluir()
         Try
             If btnExcluir.Enabled And IsNumeric(_codigoAtual) Then
-                If MsgBox("Confirma Exclusão  do Item " & txtItem.Text & "?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, Application.Info.Title) = MsgBoxResult.No Then
+                If MsgBox("Confirma Exclusão  do Item " & txtItem.Text & "?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = MsgBoxResult.No Then
                     Exit Sub
                 End If
 
@@ -365,7 +365,7 @@ Public Class FrmDetalhamentoComissaoPedidos
                 End If
 
                 If Not btnEditar.Enabled AndAlso btnSalvar.Enabled AndAlso txtVendedor.Text <> "" Then
-                    If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, Application.Info.Title) = MsgBoxResult.Yes Then
+                    If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then
                         If ValidarDadosInformados() Then
                             Return Gravar()
                         Else

@@ -105,7 +105,7 @@ Partial Public Class FrmManutencaoRequisicao
 			lblVendedor.Text = String.Empty
 			lblFormaPagamento.Text = String.Empty
 			myTab.SetTabOrder(TabOrderManager.TabScheme.AcrossFirst)
-			Usuario = repositorio.Buscar(Of Usuario)($"WHERE CD_CODUSUARIO = {Codigo_Usuario}")
+			Usuario = repositorio.Buscar(Of Mivorio.Empresarial.Entities.Usuarios.Usuario)($"WHERE CD_CODUSUARIO = {Codigo_Usuario}")
 			RequisicaoConfiguracao = repositorio.BuscarPorQuery(Of Mivorio.Empresarial.Dominio.Entidades.Requisicoes.RequisicaoConfiguracao)($"{Mivorio.Empresarial.Dominio.Entidades.Requisicoes.RequisicaoConfiguracao.ObterSql} WHERE CD_FILIAL = {Codigo_Filial} AND CD_EMPRESA = {Codigo_Empresa}")
 			_repositorioFilial = New FilialRepositorio(Mivorio.Empresarial.DBO.RepositorioBaseEmpresarial.ObterInstancia)
 			' Index 2 means no operation filter; see ObterFiltroPesquisa.

@@ -25,7 +25,7 @@ Partial Public Class FrmManutencaoRequisicao
     Private ItensRequisicaoes As List(Of Mivorio.Empresarial.Dominio.Entidades.Requisicoes.RequisicaoItem)
     Private RequisicaoItem As Mivorio.Empresarial.Dominio.Entidades.Requisicoes.RequisicaoItem
     Private RequisicaoConfiguracao As Mivorio.Empresarial.Dominio.Entidades.Requisicoes.RequisicaoConfiguracao
-    Private Usuario As Mivorio.Empresarial.Dominio.Entidades.Usuario
+    Private Usuario As Mivorio.Empresarial.Entities.Usuarios.Usuario
     ''' <summary>
     ''' This is declared as String, so any arithmetic or formatting that needs a number must convert
     ''' it first.

@@ -44,7 +44,7 @@ Partial Public Module Funcoes
             Exit Sub
         End If
 
-        AtualizarMensagemStatusFormularioPrincipal("Aguarde... Atualizando Receita Pis/Cofins - Regra.")
+        AtualizarStatusProcessamento("Aguarde... Atualizando Receita Pis/Cofins - Regra.")
 
         Select Case numeroOrigem
             Case 0 'Entrada
@@ -73,7 +73,7 @@ Partial Public Module Funcoes
 
 
         If Not String.IsNullOrWhiteSpace(valorRegraIpi) Then
-            AtualizarMensagemStatusFormularioPrincipal("Aguarde... Atualizando Valor IPI - Regra.")
+            AtualizarStatusProcessamento("Aguarde... Atualizando Valor IPI - Regra.")
             If Not IsDBNull(valorPauta) Then
                 valorRegraIpi = Replace(valorRegraIpi, "VL_VALOR_PAUTA", Replace(CDbl(valorPauta), ",", "."))
             End If
@@ -108,7 +108,7 @@ Partial Public Module Funcoes
 
 
         If Not String.IsNullOrWhiteSpace(valorRegraIcms) Then
-            AtualizarMensagemStatusFormularioPrincipal("Aguarde... Atualizando Valor ICMS - Regra.")
+            AtualizarStatusProcessamento("Aguarde... Atualizando Valor ICMS - Regra.")
             If {0, 1, 2, 3, 5}.Contains(numeroOrigem) Then
                 If Not IsDBNull(valorPauta) Then
                     valorRegraIcms = Replace(valorRegraIcms, "VL_VALOR_PAUTA", Replace(CDbl(valorPauta), ",", "."))
@@ -157,7 +157,7 @@ Partial Public Module Funcoes
 
 
         If Not String.IsNullOrWhiteSpace(valorRegraIcmsST) Then
-            AtualizarMensagemStatusFormularioPrincipal("Aguarde... Atualizando Valor ICMS ST - Regra.")
+            AtualizarStatusProcessamento("Aguarde... Atualizando Valor ICMS ST - Regra.")
             If {0, 1, 2, 3, 5}.Contains(numeroOrigem) Then
                 If Not IsDBNull(valorPauta) Then
                     valorRegraIcmsST = Replace(valorRegraIcmsST, "VL_VALOR_PAUTA", Replace(CDbl(valorPauta), ",", "."))
@@ -194,7 +194,7 @@ Partial Public Module Funcoes
 
 
         If Not String.IsNullOrWhiteSpace(valorRegraBaseIpi) Then
-            AtualizarMensagemStatusFormularioPrincipal("Aguarde... Atualizando Base IPI - Regra.")
+            AtualizarStatusProcessamento("Aguarde... Atualizando Base IPI - Regra.")
             If Not IsDBNull(valorPauta) Then
                 valorRegraBaseIpi = Replace(valorRegraBaseIpi, "VL_VALOR_PAUTA", Replace(CDbl(valorPauta), ",", "."))
             End If

@@ -26,7 +26,7 @@ Partial Public Module Funcoes
     Private Sub RegraCalculoImpostosAtualizarValorBaseIcmsRegraNatureza(codigoLancamento As String, codigoItem As String, numeroOrigem As Long, valorRegraBaseIcms As String, valorPauta As Object)
 
         If Not String.IsNullOrWhiteSpace(valorRegraBaseIcms) Then
-            AtualizarMensagemStatusFormularioPrincipal("Aguarde... Atualizando Base ICMS - Regra.")
+            AtualizarStatusProcessamento("Aguarde... Atualizando Base ICMS - Regra.")
 
             If {0, 1, 2, 3, 5}.Contains(numeroOrigem) AndAlso Not IsDBNull(valorPauta) Then _
                 valorRegraBaseIcms = Replace(valorRegraBaseIcms, "VL_VALOR_PAUTA", Replace(CDbl(valorPauta), ",", "."))
@@ -80,7 +80,7 @@ Partial Public Module Funcoes
     Private Sub RegraCalculoImpostosAtualizarValorBaseIcmsSubstituicaoTributariaRegraNatureza(codigoLancamento As String, codigoItem As String, numeroOrigem As Long, valorRegraBaseIcmsST As String, valorPauta As Object)
 
         If Not String.IsNullOrWhiteSpace(valorRegraBaseIcmsST) Then
-            AtualizarMensagemStatusFormularioPrincipal("Aguarde... Atualizando Base ICMS ST - Regra.")
+            AtualizarStatusProcessamento("Aguarde... Atualizando Base ICMS ST - Regra.")
 
             If {0, 1, 2, 3, 5}.Contains(numeroOrigem) AndAlso Not IsDBNull(valorPauta) Then _
                 valorRegraBaseIcmsST = Replace(valorRegraBaseIcmsST, "VL_VALOR_PAUTA", Replace(CDbl(valorPauta), ",", "."))
@@ -136,7 +136,7 @@ Partial Public Module Funcoes
         If String.IsNullOrWhiteSpace(valorRegraBasePis) Or valorRegraBasePis = "SP_REGRA_PIS_NOTAS_FATURAMENTO" Then Exit Sub
 
         With itemTabela
-            AtualizarMensagemStatusFormularioPrincipal("Aguarde... Atualizando Valor Base Pis - Regra.")
+            AtualizarStatusProcessamento("Aguarde... Atualizando Valor Base Pis - Regra.")
 
             If Not IsDBNull(.Fields("VL_VALOR_PAUTA").Value) Then
                 valorRegraBasePis = Replace(valorRegraBasePis, "VL_VALOR_PAUTA", Replace(CDbl(.Fields("VL_VALOR_PAUTA").Value), ",", "."))

@@ -92,7 +92,7 @@ Public Class UtilitariosRelatorio
         Dim relatorio As New CrystalDecisions.CrystalReports.Engine.ReportDocument
 
 
-        relatorio.Load($"{Application.Info.DirectoryPath}\rpt\grafico\{nomeRelatorio}.lay")
+        relatorio.Load($"{My.Application.Info.DirectoryPath}\rpt\grafico\{nomeRelatorio}.lay")
 
         ' A report counts as the new model when it declares at least one parameter field.
         Return relatorio.ParameterFields.Count > 0

@@ -12,12 +12,12 @@ Public Class VisualizacaoWebServico
 
         ' An empty URL stops here, before any file is written or any form is opened.
         If String.IsNullOrEmpty(url) Then
-            MsgBox("URL do documento não informada!", MsgBoxStyle.Exclamation, Application.Info.Title)
+            MsgBox("URL do documento não informada!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
             Exit Function
         End If
 
         ' There is one file per session, overwritten on each view in the same session.
-        Dim caminhoAnexo As String = Application.Info.DirectoryPath & "\RelatoriosPDF\NFSE_" & Variaveis.Sessao_ID & ".pdf"
+        Dim caminhoAnexo As String = My.Application.Info.DirectoryPath & "\RelatoriosPDF\NFSE_" & Variaveis.Sessao_ID & ".pdf"
 
         Dim pdf = contexto.BuscarTodosRegistros(Of Mivorio.Empresarial.BD.Tabelas.NotaFiscal)(Function(x) x.Codigo = codigoLancamento).FirstOrDefault?.PdfNfse
 
@@ -49,7 +49,7 @@ Public Class VisualizacaoWebServico
 
         If solicitarEnvioEmail Then
             ' The e-mail form opens only when the caller asks for it and the user answers Yes.
-            If MsgBox("Enviar Informações para o Destinatário/Cliente?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, Application.Info.Title) = vbYes Then
+            If MsgBox("Enviar Informações para o Destinatário/Cliente?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = vbYes Then
                 Centra_Pesquisa_Sem_Maximizar(frm_Email)
             End If
         End If

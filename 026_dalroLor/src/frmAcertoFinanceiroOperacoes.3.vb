@@ -6,6 +6,12 @@ Imports Mivorio.Empresarial.Design
 Partial Public Class frmAcertoFinanceiroOperacoes
     Inherits System.Windows.Forms.Form
 
+    ' ControlarBotoes commands: 2 edit, 3 record shown.
+    Private Enum e_Controle As Byte
+        Editar = 2
+        Atualiza = 3
+    End Enum
+
 #Region "Click"
 
     Private Sub btnContaCorrenteResgate_Click(sender As Object, e As EventArgs) Handles btnContaCorrenteResgate.Click

@@ -3,6 +3,12 @@ Imports System.ComponentModel
 Partial Public Class frmAcertoFinanceiroTitulosTerceiros
     Inherits System.Windows.Forms.Form
 
+    ' Modes passed to ComFocus/SemFocus: 0 plain hint, 1 lookup hint / white back colour.
+    Private Enum Alinhamento
+        Esquerda = 0
+        Centro = 1
+    End Enum
+
     Private Sub txt_Cliente_Validating(sender As Object, e As CancelEventArgs) Handles txt_Cliente.Validating
         Try
             ' If the box still holds Variaveis.txt_DescCampo, validation ends here and no error is

@@ -251,37 +251,37 @@ Public Class frmPraticagemLanchas
         ' Empresa and Filial columns tell them apart.
         parametrosPesquisa.tituloFormulario = "Pesquisa de Almoxarifados"
 
-        parametrosPesquisa.AdicionarColunaGrid(header:="Código",
-                                               dataPropertyName:="CD_ALMOXARIFADO",
-                                               resizable:=False,
-                                               width:=160,
-                                               visible:=True,
-                                               readOnly:=False,
-                                               alignment:=DataGridViewContentAlignment.NotSet)
+        parametrosPesquisa.AdicionarColunaGrid(campoParaUsuarioVer:="Código",
+                                               campoTabela:="CD_ALMOXARIFADO",
+                                               tamanhoResponsivo:=False,
+                                               tamanho:=160,
+                                               campoParaPesquisa:=True,
+                                               campoVarchar:=False,
+                                               alinhamento:=DataGridViewContentAlignment.NotSet)
 
-        parametrosPesquisa.AdicionarColunaGrid(header:="Nome",
-                                               dataPropertyName:="DS_ALMOXARIFADO",
-                                               resizable:=True,
-                                               width:=400,
-                                               visible:=True,
-                                               readOnly:=True,
-                                               alignment:=DataGridViewContentAlignment.NotSet)
+        parametrosPesquisa.AdicionarColunaGrid(campoParaUsuarioVer:="Nome",
+                                               campoTabela:="DS_ALMOXARIFADO",
+                                               tamanhoResponsivo:=True,
+                                               tamanho:=400,
+                                               campoParaPesquisa:=True,
+                                               campoVarchar:=True,
+                                               alinhamento:=DataGridViewContentAlignment.NotSet)
 
-        parametrosPesquisa.AdicionarColunaGrid(header:="Empresa",
-                                               dataPropertyName:="CD_EMPRESA",
-                                               resizable:=False,
-                                               width:=100,
-                                               visible:=True,
-                                               readOnly:=False,
-                                               alignment:=DataGridViewContentAlignment.NotSet)
+        parametrosPesquisa.AdicionarColunaGrid(campoParaUsuarioVer:="Empresa",
+                                               campoTabela:="CD_EMPRESA",
+                                               tamanhoResponsivo:=False,
+                                               tamanho:=100,
+                                               campoParaPesquisa:=True,
+                                               campoVarchar:=False,
+                                               alinhamento:=DataGridViewContentAlignment.NotSet)
 
-        parametrosPesquisa.AdicionarColunaGrid(header:="Filial",
-                                               dataPropertyName:="CD_FILIAL",
-                                               resizable:=False,
-                                               width:=100,
-                                               visible:=True,
-                                               readOnly:=False,
-                                               alignment:=DataGridViewContentAlignment.NotSet)
+        parametrosPesquisa.AdicionarColunaGrid(campoParaUsuarioVer:="Filial",
+                                               campoTabela:="CD_FILIAL",
+                                               tamanhoResponsivo:=False,
+                                               tamanho:=100,
+                                               campoParaPesquisa:=True,
+                                               campoVarchar:=False,
+                                               alinhamento:=DataGridViewContentAlignment.NotSet)
 
         parametrosPesquisa.tabelaPesquisa = "TBL_MATERIAIS_ALMOXARIFADO"
 
@@ -1051,79 +1051,79 @@ Public Class frmPraticagemLanchas
 
         parametrosPesquisa.tituloFormulario = "Pesquisa de Lanchas"
 
-        parametrosPesquisa.AdicionarColunaGrid(header:="Código",
-                                           dataPropertyName:="CD_PRATICAGEM_LANCHA",
-                                           resizable:=False,
-                                           width:=160,
-                                           visible:=True,
-                                           readOnly:=False,
-                                           alignment:=DataGridViewContentAlignment.NotSet)
+        parametrosPesquisa.AdicionarColunaGrid(campoParaUsuarioVer:="Código",
+                                           campoTabela:="CD_PRATICAGEM_LANCHA",
+                                           tamanhoResponsivo:=False,
+                                           tamanho:=160,
+                                           campoParaPesquisa:=True,
+                                           campoVarchar:=False,
+                                           alinhamento:=DataGridViewContentAlignment.NotSet)
 
-        parametrosPesquisa.AdicionarColunaGrid(header:="Nome",
-                                           dataPropertyName:="DS_PRATICAGEM_LANCHA",
-                                           resizable:=True,
-                                           width:=400,
-                                           visible:=True,
-                                           readOnly:=True,
-                                           alignment:=DataGridViewContentAlignment.NotSet)
+        parametrosPesquisa.AdicionarColunaGrid(campoParaUsuarioVer:="Nome",
+                                           campoTabela:="DS_PRATICAGEM_LANCHA",
+                                           tamanhoResponsivo:=True,
+                                           tamanho:=400,
+                                           campoParaPesquisa:=True,
+                                           campoVarchar:=True,
+                                           alinhamento:=DataGridViewContentAlignment.NotSet)
 
-        parametrosPesquisa.AdicionarColunaGrid(header:="Porto",
-                                           dataPropertyName:="DS_PRATICAGEM_PORTO",
-                                           resizable:=True,
-                                           width:=400,
-                                           visible:=True,
-                                           readOnly:=True,
-                                           alignment:=DataGridViewContentAlignment.NotSet)
+        parametrosPesquisa.AdicionarColunaGrid(campoParaUsuarioVer:="Porto",
+                                           campoTabela:="DS_PRATICAGEM_PORTO",
+                                           tamanhoResponsivo:=True,
+                                           tamanho:=400,
+                                           campoParaPesquisa:=True,
+                                           campoVarchar:=True,
+                                           alinhamento:=DataGridViewContentAlignment.NotSet)
 
-        parametrosPesquisa.AdicionarColunaGrid(header:="Tipo de Embarcação",
-                                           dataPropertyName:="DS_TIPO_EMBARCACAO",
-                                           resizable:=False,
-                                           width:=200,
-                                           visible:=True,
-                                           readOnly:=True,
-                                           alignment:=DataGridViewContentAlignment.NotSet)
+        parametrosPesquisa.AdicionarColunaGrid(campoParaUsuarioVer:="Tipo de Embarcação",
+                                           campoTabela:="DS_TIPO_EMBARCACAO",
+                                           tamanhoResponsivo:=False,
+                                           tamanho:=200,
+                                           campoParaPesquisa:=True,
+                                           campoVarchar:=True,
+                                           alinhamento:=DataGridViewContentAlignment.NotSet)
 
-        parametrosPesquisa.AdicionarColunaGrid(header:="Nro Registro Marinha",
-                                           dataPropertyName:="NR_REGISTRO_MARINHA",
-                                           resizable:=False,
-                                           width:=160,
-                                           visible:=True,
-                                           readOnly:=False,
-                                           alignment:=DataGridViewContentAlignment.NotSet)
+        parametrosPesquisa.AdicionarColunaGrid(campoParaUsuarioVer:="Nro Registro Marinha",
+                                           campoTabela:="NR_REGISTRO_MARINHA",
+                                           tamanhoResponsivo:=False,
+                                           tamanho:=160,
+                                           campoParaPesquisa:=True,
+                                           campoVarchar:=False,
+                                           alinhamento:=DataGridViewContentAlignment.NotSet)
 
-        parametrosPesquisa.AdicionarColunaGrid(header:="Ano",
-                                           dataPropertyName:="NR_ANO",
-                                           resizable:=False,
-                                           width:=160,
-                                           visible:=True,
-                                           readOnly:=False,
-                                           alignment:=DataGridViewContentAlignment.NotSet)
+        parametrosPesquisa.AdicionarColunaGrid(campoParaUsuarioVer:="Ano",
+                                           campoTabela:="NR_ANO",
+                                           tamanhoResponsivo:=False,
+                                           tamanho:=160,
+                                           campoParaPesquisa:=True,
+                                           campoVarchar:=False,
+                                           alinhamento:=DataGridViewContentAlignment.NotSet)
 
-        parametrosPesquisa.AdicionarColunaGrid(header:="Capacidade",
-                                           dataPropertyName:="NR_CAPACIDADE",
-                                           resizable:=False,
-                                           width:=160,
-                                           visible:=True,
-                                           readOnly:=False,
-                                           alignment:=DataGridViewContentAlignment.NotSet)
+        parametrosPesquisa.AdicionarColunaGrid(campoParaUsuarioVer:="Capacidade",
+                                           campoTabela:="NR_CAPACIDADE",
+                                           tamanhoResponsivo:=False,
+                                           tamanho:=160,
+                                           campoParaPesquisa:=True,
+                                           campoVarchar:=False,
+                                           alinhamento:=DataGridViewContentAlignment.NotSet)
 
-        parametrosPesquisa.AdicionarColunaGrid(header:="Velocidade",
-                                           dataPropertyName:="NR_VELOCIDADE",
-                                           resizable:=False,
-                                           width:=160,
-                                           visible:=True,
-                                           readOnly:=False,
-                                           alignment:=DataGridViewContentAlignment.NotSet)
+        parametrosPesquisa.AdicionarColunaGrid(campoParaUsuarioVer:="Velocidade",
+                                           campoTabela:="NR_VELOCIDADE",
+                                           tamanhoResponsivo:=False,
+                                           tamanho:=160,
+                                           campoParaPesquisa:=True,
+                                           campoVarchar:=False,
+                                           alinhamento:=DataGridViewContentAlignment.NotSet)
 
         If X_Controle_por_Almoxarifado = 1 Then
 
-            parametrosPesquisa.AdicionarColunaGrid(header:="Almoxarifado",
-                                               dataPropertyName:="DS_ALMOXARIFADO",
-                                               resizable:=False,
-                                               width:=200,
-                                               visible:=True,
-                                               readOnly:=True,
-                                               alignment:=DataGridViewContentAlignment.NotSet)
+            parametrosPesquisa.AdicionarColunaGrid(campoParaUsuarioVer:="Almoxarifado",
+                                               campoTabela:="DS_ALMOXARIFADO",
+                                               tamanhoResponsivo:=False,
+                                               tamanho:=200,
+                                               campoParaPesquisa:=True,
+                                               campoVarchar:=True,
+                                               alinhamento:=DataGridViewContentAlignment.NotSet)
 
         End If
 

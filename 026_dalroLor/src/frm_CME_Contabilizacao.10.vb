@@ -6,6 +6,11 @@ Imports System.Data.SqlClient
 Partial Public Class frm_CME_Contabilizacao
     Inherits Form
 
+    ' Controla_Botoes commands: 1 new record, 3 edit, 4 record shown.
+    Private Enum enumAcoes As Byte
+        enum_Consulta = 4
+    End Enum
+
 
     ''' <summary>
     ''' Loads one accounting mapping into the form. When frm_Nome is "frm_CME", the lookup key is

@@ -3,6 +3,9 @@ Imports System.ComponentModel
 Partial Public Class frm_CME_Contabilizacao
     Inherits System.Windows.Forms.Form
 
+    ' Mode passed to ComFocus/SemFocus: lookup hint / white back colour.
+    Private Const Esquerdo As Byte = 1
+
     ''' <summary>
     ''' Checks the typed code against TBL_CONTABIL_TABELA_CONTABIL and shows its DS_TABELA_CONTABIL
     ''' in lbl_Compras_Retidos_COFINS. An unknown code keeps focus in the box; empty or non-numeric

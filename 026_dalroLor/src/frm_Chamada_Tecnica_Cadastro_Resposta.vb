@@ -115,7 +115,7 @@ Public Class frm_Chamada_Tecnica_Cadastro_Resposta
                 Try
                     smtp.Send(message)
                     If i = EmailsDestino.Length - 1 Then
-                        MsgBox("Chamado Enviado com Sucesso!", MsgBoxStyle.Information, Application.Info.Title)
+                        MsgBox("Chamado Enviado com Sucesso!", MsgBoxStyle.Information, My.Application.Info.Title)
                     End If
 
                     ' Destruimos o objeto "Message" e "SmtpMail" para assegurar que todos os recursos de memória estão sendo liberados.
@@ -223,7 +223,7 @@ Public Class frm_Chamada_Tecnica_Cadastro_Resposta
                 End If
             ElseIf TbPermissoes.Fields("X_ALTERAR").Value = True AndAlso btn_Editar.Enabled = False Then
                 ' FORM PODE SER PERSONALIZADO
-                If MsgBox("Salvar Registro?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, Application.Info.Title) = MsgBoxResult.Yes Then
+                If MsgBox("Salvar Registro?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, My.Application.Info.Title) = MsgBoxResult.Yes Then
                     Gravar()
                 End If
             End If
@@ -337,11 +337,11 @@ Public Class frm_Chamada_Tecnica_Cadastro_Resposta
             frm_Relatorio.WindowState = FormWindowState.Maximized
             frm_Relatorio.Show()
 
-            If IO.File.Exists(Application.Info.DirectoryPath & "\RelatoriosPDF\Relatorio_" & Sessao_ID & ".pdf") Then
-                IO.File.Delete(Application.Info.DirectoryPath & "\RelatoriosPDF\Relatorio_" & Sessao_ID & ".pdf")
+            If IO.File.Exists(My.Application.Info.DirectoryPath & "\RelatoriosPDF\Relatorio_" & Sessao_ID & ".pdf") Then
+                IO.File.Delete(My.Application.Info.DirectoryPath & "\RelatoriosPDF\Relatorio_" & Sessao_ID & ".pdf")
             End If
 
-            MeuRelatorio.ExportToDisk(CrystalDecisions.Shared.ExportFormatType.PortableDocFormat, Application.Info.DirectoryPath & "\RelatoriosPDF\Relatorio_" & Sessao_ID & ".pdf")
+            MeuRelatorio.ExportToDisk(CrystalDecisions.Shared.ExportFormatType.PortableDocFormat, My.Application.Info.DirectoryPath & "\RelatoriosPDF\Relatorio_" & Sessao_ID & ".pdf")
 
             Loading_Fim()
 
@@ -416,7 +416,7 @@ Public Class frm_Chamada_Tecnica_Cadastro_Resposta
             End If
              
             If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) = True Then
-                MsgBox("Existem Campos que ainda não Foram Válidados. Favor Corrigir!", MsgBoxStyle.Exclamation, Application.Info.Title)
+                MsgBox("Existem Campos que ainda não Foram Válidados. Favor Corrigir!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                 Seta_Foco_Erro(frm_Principal.ErrorProvider, Me)
                 Exit Sub
             End If
@@ -455,7 +455,7 @@ Public Class frm_Chamada_Tecnica_Cadastro_Resposta
 
             Enviar_Email()
 
-            MsgBox("DADOS SALVOS COM SUCESSO!", MsgBoxStyle.Information, Application.Info.Title)
+            MsgBox("DADOS SALVOS COM SUCESSO!", MsgBoxStyle.Information, My.Application.Info.Title)
 
             Controla_Botoes(4)
 
@@ -544,7 +544,7 @@ Public Class frm_Chamada_Tecnica_Cadastro_Resposta
         Try
             If TbPermissoes.Fields("X_Alterar").Value = True Then
                 If btn_Editar.Enabled = False Then
-                    Select Case MsgBox(Me.Text & " não salvo." & Chr(13) & "Salvar Registro?", MsgBoxStyle.OkCancel + MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.DefaultButton3 + MsgBoxStyle.Question, Application.Info.Title)
+                    Select Case MsgBox(Me.Text & " não salvo." & Chr(13) & "Salvar Registro?", MsgBoxStyle.OkCancel + MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.DefaultButton3 + MsgBoxStyle.Question, My.Application.Info.Title)
                         Case MsgBoxResult.Cancel
                             ' CLICOU PARA CANCELAR A OPERACAO
                             e.Cancel = True
@@ -717,7 +717,7 @@ Public Class frm_Chamada_Tecnica_Cadastro_Resposta
 
             With Janela
                 .Title = "Selecione o Documento"
-                .InitialDirectory = Application.Info.DirectoryPath
+                .InitialDirectory = My.Application.Info.DirectoryPath
                 .Filter = "Documento (*.*) |*.*"
 
                 If Janela.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -739,7 +739,7 @@ Public Class frm_Chamada_Tecnica_Cadastro_Resposta
             If lst_Anexos.Items.Count <= 0 Then Exit Sub
             If lst_Anexos.SelectedIndex < 0 Then Exit Sub
 
-            If MsgBox("Abrir Anexo?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, Application.Info.Title) = MsgBoxResult.No Then
+            If MsgBox("Abrir Anexo?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.No Then
                 Exit Sub
             End If
 
@@ -787,11 +787,11 @@ Public Class frm_Chamada_Tecnica_Cadastro_Resposta
                         Dim ArrImage() As Byte = TbChamadoAnexo.Fields("IM_ANEXO").Value
                         Dim Img As New MemoryStream(ArrImage)
 
-                        If Not Directory.Exists(Application.Info.DirectoryPath & "\Arquivos") Then
-                            Directory.CreateDirectory(Application.Info.DirectoryPath & "\Arquivos")
+                        If Not Directory.Exists(My.Application.Info.DirectoryPath & "\Arquivos") Then
+                            Directory.CreateDirectory(My.Application.Info.DirectoryPath & "\Arquivos")
                         End If
 
-                        Dim Pasta_Anexos As String = Path.GetFullPath(Application.Info.DirectoryPath & "\Arquivos")
+                        Dim Pasta_Anexos As String = Path.GetFullPath(My.Application.Info.DirectoryPath & "\Arquivos")
                         Dim Nome_Anexo As String = Path.GetFileName(CStr(TbChamadoAnexo.Fields("DS_ANEXO").Value))
                         Dim Caminho_Anexo As String = Path.GetFullPath(Path.Combine(Pasta_Anexos, Nome_Anexo))
 

@@ -5,6 +5,12 @@ Imports nMivorio.Utilitarios.Controles
 Partial Public Class frm_Clientes_Configuracao_Financeira
     Inherits System.Windows.Forms.Form
 
+    ' Controla_Botoes commands: 1 new record, 3 edit, 4 record shown.
+    Private Enum TButtons As Byte
+        btn_Novo = 1
+        btn_Desfazer = 4
+    End Enum
+
     Private Sub Localizar()
         Try
 

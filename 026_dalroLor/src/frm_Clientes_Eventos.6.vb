@@ -3,6 +3,8 @@ Imports ADODB
 Partial Public Class frm_Clientes_Eventos
     Inherits System.Windows.Forms.Form
 
+    Private sSQL As String
+
 #Region "Declarações"
 
 #End Region

@@ -216,7 +216,7 @@ Partial Public Class frm_Clientes_Simplificado
                             txt_Codigo.Focus()
                         End If
                         txt_Codigo.Text = ""
-                        Call Novo
+                        Call Novo(0)
                     End If
                     .Close()
                 End With
@@ -410,7 +410,7 @@ Partial Public Class frm_Clientes_Simplificado
                 ' was typed.
                 Clipboard.SetText(nrCnpj)
             End If
-            Call Novo()
+            Call Novo(0)
             frm_Nome = Me.Name
             ' Reset so that a code left by an earlier search cannot trigger Localizar. Only a
             ' positive value present after the search dialog returns loads a record.

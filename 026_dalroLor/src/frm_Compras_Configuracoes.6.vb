@@ -3,6 +3,11 @@ Imports System.ComponentModel
 Partial Public Class frm_Compras_Configuracoes
     Inherits System.Windows.Forms.Form
 
+    ' Mode passed to ComFocus/SemFocus: lookup hint / white back colour.
+    Private Enum TpAcao As Byte
+        Memorizar = 1
+    End Enum
+
 #Region "SITUAÇÃO ORDEM DE SERVIÇO"
     Private Sub txt_Status_Situacao_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Status_Situacao.Validating
         Try

@@ -18,6 +18,11 @@ Imports Newtonsoft.Json
 Partial Public Class frm_Compras_Cotacao_Multipla
     Inherits System.Windows.Forms.Form
 
+    ' The file imports System.String, whose instance Trim would shadow Strings.Trim; this keeps Trim bound to Strings.Trim.
+    Private Shared Function Trim(Texto As String) As String
+        Return Strings.Trim(Texto)
+    End Function
+
     ''' <summary>
     ''' Marks the form title as read-only when include, delete and change are all denied. Only the
     ''' first matching row is read. If no row matches, reading the fields raises an error that ends

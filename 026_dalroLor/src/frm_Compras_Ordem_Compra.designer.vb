@@ -2537,4 +2537,8 @@ Partial Class frm_Compras_Ordem_Compra
 
     End Sub
 
+    Friend WithEvents pnlIntegracaoVELVEVIO_NumerodoControle As System.Windows.Forms.Panel
+    Friend WithEvents pnlIntegracaoVELVEVIO_OrdemdeTrabalho As System.Windows.Forms.Panel
+    Friend WithEvents pnlIntegracaoVELVEVIO_ContaContabil As System.Windows.Forms.Panel
+
 End Class

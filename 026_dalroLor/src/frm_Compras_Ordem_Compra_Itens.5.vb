@@ -197,25 +197,25 @@ Partial Public Class frm_Compras_Ordem_Compra_Itens
             If IsNumeric(txt_Centro_Custo.Text) Then
                 TbOrdemCompraItens.Fields("CD_CENTRO_CUSTO").Value = txt_Centro_Custo.Text
             Else
-                TbOrdemCompraItens.Fields("CD_CENTRO_CUSTO").Value = DBNull.Value
+                TbOrdemCompraItens.Fields("CD_CENTRO_CUSTO").Value = System.DBNull.Value
             End If
 
             If IsNumeric(txt_Conta_Gerencial.Text) Then
                 TbOrdemCompraItens.Fields("CD_CONTA_GERENCIAL").Value = txt_Conta_Gerencial.Text
             Else
-                TbOrdemCompraItens.Fields("CD_CONTA_GERENCIAL").Value = DBNull.Value
+                TbOrdemCompraItens.Fields("CD_CONTA_GERENCIAL").Value = System.DBNull.Value
             End If
 
             If IsNumeric(txt_Unidade_Conversao.Text) Then
                 TbOrdemCompraItens.Fields("CD_UNIDADE_CONVERSAO").Value = txt_Unidade_Conversao.Text
             Else
-                TbOrdemCompraItens.Fields("CD_UNIDADE_CONVERSAO").Value = DBNull.Value
+                TbOrdemCompraItens.Fields("CD_UNIDADE_CONVERSAO").Value = System.DBNull.Value
             End If
 
             If IsNumeric(txt_Ordem_Servico.Text) Then
                 TbOrdemCompraItens.Fields("CD_ORDEM_SERVICO").Value = txt_Ordem_Servico.Text
             Else
-                TbOrdemCompraItens.Fields("CD_ORDEM_SERVICO").Value = DBNull.Value
+                TbOrdemCompraItens.Fields("CD_ORDEM_SERVICO").Value = System.DBNull.Value
             End If
 
             ' The CME description is stored only together with its code.
@@ -223,14 +223,14 @@ Partial Public Class frm_Compras_Ordem_Compra_Itens
                 TbOrdemCompraItens.Fields("DS_CME").Value = lbl_CME.Text
                 TbOrdemCompraItens.Fields("CD_CME").Value = txt_CME.Text
             Else
-                TbOrdemCompraItens.Fields("CD_CME").Value = DBNull.Value
-                TbOrdemCompraItens.Fields("DS_CME").Value = DBNull.Value
+                TbOrdemCompraItens.Fields("CD_CME").Value = System.DBNull.Value
+                TbOrdemCompraItens.Fields("DS_CME").Value = System.DBNull.Value
             End If
 
             If Not Trim(txt_OBS.Text) = "" Then
                 TbOrdemCompraItens.Fields("DS_OBS").Value = txt_OBS.Text
             Else
-                TbOrdemCompraItens.Fields("DS_OBS").Value = DBNull.Value
+                TbOrdemCompraItens.Fields("DS_OBS").Value = System.DBNull.Value
             End If
 
             ' The update time comes from the server clock, not the local machine.
@@ -246,7 +246,7 @@ Partial Public Class frm_Compras_Ordem_Compra_Itens
             ElseIf IsDate(frm_Compras_Ordem_Compra.txt_DtEntrega_Prevista.Text) Then
                 TbOrdemCompraItens.Fields("DT_ENTREGA").Value = frm_Compras_Ordem_Compra.txt_DtEntrega_Prevista.Text
             Else
-                TbOrdemCompraItens.Fields("DT_ENTREGA").Value = DBNull.Value
+                TbOrdemCompraItens.Fields("DT_ENTREGA").Value = System.DBNull.Value
             End If
 
             RsTmp.Update()

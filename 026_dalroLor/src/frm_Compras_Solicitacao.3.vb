@@ -6,6 +6,14 @@ Imports System.Text
 Partial Public Class frm_Compras_Solicitacao
     Inherits System.Windows.Forms.Form
 
+    ' Commands of Novo/Gravar/Controla_Botoes: 0 new (button), 1 empty form, 2 after delete, 4 record shown.
+    Private Enum Principal_Botao As Byte
+        Novo = 0
+        Editar = 1
+        Cancelar = 2
+        Localizar = 4
+    End Enum
+
     Private Sub Gravar(ByVal Comando As Byte)
         Try
             If btn_Salvar.Enabled = False Then Exit Sub

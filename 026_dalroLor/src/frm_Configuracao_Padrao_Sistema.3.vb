@@ -5,6 +5,11 @@ Imports System.Linq.Expressions
 Partial Public Class frm_Configuracao_Padrao_Sistema
     Inherits System.Windows.Forms.Form
 
+    ' Controla_Botoes commands: 1 new record, 3 edit, 4 record shown.
+    Private Enum Evento As Byte
+        Pesquisar = 4
+    End Enum
+
     ''' <summary>
     ''' Fills the form from the default configuration record whose code is in Codigo_Pesquisado.
     ''' Non-zero codes are consumed: the code is reset to 0 after the query, so each search loads

@@ -24,6 +24,9 @@ Imports System.Text
 Partial Public Class frm_Email
     Inherits Form
 
+    ' Body of the NFS-e e-mail, read from the template and filled per note.
+    Private Texto_Email As String
+
 #Region "Procedimentos"
     ''' <summary>
     ''' Fills recipient, subject, message and attachments for one note according to Me.Tag. Contador

@@ -6,6 +6,12 @@ Imports ADODB.CursorLocationEnum
 Partial Public Class frm_Email_Configuracao
     Inherits System.Windows.Forms.Form
 
+    ' Commands of Novo: 0 from the buttons (offers to save), 2 after delete (closes the recordset).
+    Private Enum Tipo_Gravar As Byte
+        Novo_Rapido = 0
+        Novo = 2
+    End Enum
+
     ''' <summary>
     ''' Loads the record chosen in the search screen into the form. Does nothing while
     ''' Codigo_Pesquisado is 0, so a cancelled search leaves the form as it was.

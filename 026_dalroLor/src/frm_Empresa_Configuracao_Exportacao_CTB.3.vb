@@ -13,6 +13,12 @@ Imports Mivorio.Empresarial.Negocios
 Partial Public Class frm_Empresa_Configuracao_Exportacao_CTB
     Inherits System.Windows.Forms.Form
 
+    ' Controla_Botoes commands: 1 new record, 3 edit, 4 record shown.
+    Private Enum TaskBotao As Byte
+        Novo = 1
+        Pesquisar = 4
+    End Enum
+
     '*************************************************************************************************************************
     '**** Rotinas Referentes A Pesquisa/Exibe Dados
     '*************************************************************************************************************************

@@ -169,7 +169,7 @@ Public Class frm_Entidades_Centro_Custos
             Else
                 If (TbPermissoes.Fields("X_ALTERAR").Value = True) And
                    (btn_Editar.Enabled = False) Then
-                    If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, Application.Info.Title) = vbYes Then
+                    If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = vbYes Then
                         Call Gravar(0)
                     End If
                 End If
@@ -224,7 +224,7 @@ Public Class frm_Entidades_Centro_Custos
             ' Only a saved record, one with a numeric ID, is deleted. Otherwise the button only
             ' abandons the unsaved entry.
             If IsNumeric(lbl_ID.Text) Then
-                If MsgBox("Confirma Exclusão da Carteira : " & txt_Empresa.Text & "?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, Application.Info.Title) = vbNo Then
+                If MsgBox("Confirma Exclusão da Carteira : " & txt_Empresa.Text & "?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = vbNo Then
                     Exit Sub
                 End If
                 Call Procedures.Loading_Inicia()
@@ -235,7 +235,7 @@ Public Class frm_Entidades_Centro_Custos
                 Linha_Atual = Linha_Atual - 1
                 Atualiza_Item()
             Else
-                If MsgBox("Cancelar Cadastro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, Application.Info.Title) = vbNo Then
+                If MsgBox("Cancelar Cadastro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = vbNo Then
                     Exit Sub
                 End If
             End If
@@ -270,7 +270,7 @@ Public Class frm_Entidades_Centro_Custos
             ' Save is blocked while any error is still set on this form, including errors left by
             ' the Validating handlers.
             If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) Then
-                MsgBox("Existem Campos que ainda não Foram Válidados. Favor Corrigir!", MsgBoxStyle.Exclamation, Application.Info.Title)
+                MsgBox("Existem Campos que ainda não Foram Válidados. Favor Corrigir!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                 Call Procedures.Seta_Foco_Erro(frm_Principal.ErrorProvider, Me)
                 Exit Sub
             End If
@@ -280,7 +280,7 @@ Public Class frm_Entidades_Centro_Custos
                 frm_Principal.st_Status.Text = "Aguarde... Verificando se Configuração Existe."
                 Application.DoEvents()
                 If Busca_Count("TBL_ENTIDADES_CENTRO_CUSTOS", "CD_ENTIDADE = " & Codigo_Sql(ed_Entidade.Text) & " AND CD_EMPRESA = " & Codigo_Sql(txt_Empresa.Text)) > 0 Then
-                    MsgBox("JÁ EXISTE CENTRO DE CUSTO CONFIGURADO PARA A EMPRESA/VENDEDOR ATUAL!", MsgBoxStyle.Exclamation, Application.Info.Title)
+                    MsgBox("JÁ EXISTE CENTRO DE CUSTO CONFIGURADO PARA A EMPRESA/VENDEDOR ATUAL!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                     Exit Sub
                 End If
             End If
@@ -289,7 +289,7 @@ Public Class frm_Entidades_Centro_Custos
             ' Runs on both insert and edit: the cost center must exist for the chosen company in
             ' TBL_CUSTOS_CENTRO_CUSTOS.
             If Busca_Count("TBL_CUSTOS_CENTRO_CUSTOS", "CD_CENTRO_CUSTO = " & Codigo_Sql(txt_Centro_Custo.Text) & " AND CD_EMPRESA = " & Codigo_Sql(txt_Empresa.Text)) <= 0 Then
-                MsgBox("CENTRO DE CUSTO NÃO PERTENCE A EMPRESA INFORMADA!", MsgBoxStyle.Exclamation, Application.Info.Title)
+                MsgBox("CENTRO DE CUSTO NÃO PERTENCE A EMPRESA INFORMADA!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                 Exit Sub
             End If
             frm_Principal.st_Status.Text = "Aguarde... Iniciando Gravação."
@@ -434,7 +434,7 @@ Public Class frm_Entidades_Centro_Custos
                     Exit Sub
                 End If
                 If Not btn_Editar.Enabled Then
-                    If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, Application.Info.Title) = vbYes Then
+                    If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = vbYes Then
                         Call Gravar(0)
                     End If
                 End If
@@ -734,7 +734,7 @@ Public Class frm_Entidades_Centro_Custos
             ' form is in insert or edit mode with possibly unsaved data.
             If TbPermissoes.Fields("X_Alterar").Value = True Then
                 If Not btn_Editar.Enabled Then
-                    Select Case MsgBox(Me.Text & " não salvo." & vbCr & "Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNoCancel + MsgBoxStyle.DefaultButton3, Application.Info.Title)
+                    Select Case MsgBox(Me.Text & " não salvo." & vbCr & "Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNoCancel + MsgBoxStyle.DefaultButton3, My.Application.Info.Title)
                         Case MsgBoxResult.Yes
                             Call Gravar(0)
                         Case MsgBoxResult.No
@@ -918,7 +918,7 @@ Public Class frm_Entidades_Centro_Custos
             If dgv_Detalhamento.RowCount <= 0 Then
                 Exit Sub
             End If
-            If MsgBox("Confirma Exclusão de Todas as Carteira Autorizadas?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, Application.Info.Title) = vbNo Then
+            If MsgBox("Confirma Exclusão de Todas as Carteira Autorizadas?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = vbNo Then
                 Exit Sub
             End If
             ' CD_ID values are read from the grid rows as loaded before the loop. The grid is only
@@ -928,7 +928,7 @@ Public Class frm_Entidades_Centro_Custos
                 Application.DoEvents()
                 Call Deleta_Dados("TBL_ENTIDADES_CENTRO_CUSTOS", "(CD_ID = " & dgv_Detalhamento.Rows(Row_Atual).Cells("CD_ID").Value & ")")
             Next
-            MsgBox("EXCLUSÃO DOS DADOS EFETUADA COM SUCESSO!", MsgBoxStyle.Information, Application.Info.Title)
+            MsgBox("EXCLUSÃO DOS DADOS EFETUADA COM SUCESSO!", MsgBoxStyle.Information, My.Application.Info.Title)
             Call Carrega_Totais_Itens()
             Call Novo(2)
             If txt_Empresa.Enabled = True Then

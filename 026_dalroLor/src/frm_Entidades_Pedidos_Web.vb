@@ -5,6 +5,10 @@ Imports System.Security.Permissions
 Imports System.ComponentModel
 Public Class frm_Entidades_Pedidos_Web
 
+    ' SendKeys braces around a key name.
+    Private Const Cd_Novo_Proximo As String = "{"
+    Private Const Cd_Novo_Pos As String = "}"
+
     Dim TbContratos_Gestao As New ADODB.Recordset
 
     Dim TbPermissoes As New ADODB.Recordset

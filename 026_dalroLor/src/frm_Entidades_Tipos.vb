@@ -29,7 +29,7 @@ Public Class frm_Entidades_Tipos
             End With
 
             Dim Sql As String = "SELECT * FROM DBO.SEL_PESQUISA_PERMISSOES_USUARIOS WHERE (DS_NOMEFORM = '" & Name & "') AND (CD_CODUSUARIO = " & Codigo_Usuario & ")"
-            Abrir_RecordSet($"{System.Reflection.MethodInfo.GetCurrentMethod.Name}", Name, tbErro:=0, TbPermissoes, Sql)
+            Abrir_RecordSet($"{System.Reflection.MethodInfo.GetCurrentMethod.Name}", Name, 0, TbPermissoes, Sql)
             Sql = String.Empty
 
             If TbPermissoes.Fields("X_INCLUIR").Value = False And TbPermissoes.Fields("X_EXCLUIR").Value = False And TbPermissoes.Fields("X_ALTERAR").Value = False Then
@@ -856,7 +856,7 @@ Public Class frm_Entidades_Tipos
                     ' CLng turns the typed code into a number before it goes into the query.
                     Sql = "SELECT CD_TIPO FROM DBO.TBL_ENTIDADES_TIPO WHERE (CD_TIPO = " & CLng(txt_Codigo.Text) & ")"
 
-                    Abrir_RecordSet($"{System.Reflection.MethodInfo.GetCurrentMethod.Name}", Name, tbErro:=0, TblPesquisa, Sql)
+                    Abrir_RecordSet($"{System.Reflection.MethodInfo.GetCurrentMethod.Name}", Name, 0, TblPesquisa, Sql)
                     Sql = String.Empty
 
                     If .RecordCount > 0 Then

@@ -8,6 +8,11 @@ Imports Mivorio.Empresarial.Repositorio.BibliotecasRepositorio
 Partial Public Class frm_Filial
     Inherits System.Windows.Forms.Form
 
+    ' Mode passed to ComFocus/SemFocus: lookup hint / white back colour.
+    Private Enum TextAlign
+        left = 1
+    End Enum
+
     Private Sub btn_Historico_Alteracoes_Click(sender As Object, e As EventArgs) Handles btn_Historico_Alteracoes.Click
         ' The change log opens only when the branch code is numeric; with a blank or non-numeric
         ' code nothing happens.

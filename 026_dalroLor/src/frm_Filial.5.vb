@@ -4,6 +4,11 @@ Imports Mivorio.Empresarial
 Partial Public Class frm_Filial
     Inherits System.Windows.Forms.Form
 
+    ' Commands of Busca_DataHora_Servidor: 1 date, 3 time, 4 date and time.
+    Private Enum TipoDataHora As Byte
+        DATA_HORA = 4
+    End Enum
+
     ''' <summary>
     ''' Validates the required fields, writes the branch row through TbFilial, refreshes the globals
     ''' and the main window, then reloads with Localizar. Any exception cancels the pending edit and

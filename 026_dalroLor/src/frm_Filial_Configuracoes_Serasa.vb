@@ -9,6 +9,12 @@ Imports Mivorio.Empresarial.Negocios
 ''' </summary>
 Public Class frm_Filial_Configuracoes_Serasa
 
+    ' Modes passed to ComFocus (Cor_Code: plain hint) and SemFocus (Cor_White: white back colour).
+    Private Enum Cor As Byte
+        Cor_Code = 0
+        Cor_White = 1
+    End Enum
+
 #Region "Recordsets"
     ''' <summary>
     ''' Shared by Localizar and Gravar. Gravar writes into whatever row Localizar left open, so the

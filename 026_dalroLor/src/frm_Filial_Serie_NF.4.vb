@@ -4,6 +4,18 @@ Imports dalroLor.Procedures
 Partial Public Class frm_Filial_Serie_NF
     Inherits System.Windows.Forms.Form
 
+    ' Commands of Novo (0 from the buttons, 2 after delete) and Controla_Botoes (1 new, 4 record shown).
+    Private Enum Eventos As Byte
+        Novo = 0
+    End Enum
+    Private Enum Comandos As Byte
+        Cancelar = 2
+    End Enum
+    Private Enum Controles As Byte
+        Novo = 1
+        Localizar = 4
+    End Enum
+
     Private Sub Localizar()
         Try
             If Codigo_Pesquisado = 0 Then

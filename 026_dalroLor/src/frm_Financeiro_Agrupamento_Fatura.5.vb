@@ -10,6 +10,9 @@ Imports System.Data.Common
 Partial Public Class frm_Financeiro_Agrupamento_Fatura
     Inherits Form
 
+    Private Const adOpenDynamic As ADODB.CursorTypeEnum = ADODB.CursorTypeEnum.adOpenDynamic
+    Private Const adLockPessimistic As ADODB.LockTypeEnum = ADODB.LockTypeEnum.adLockPessimistic
+
 #Region "Procedimentos"
 
     Private Sub Agrupa_Titulos()

@@ -4,6 +4,11 @@ Imports ADODB
 Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa
     Inherits Form
 
+    ' Controla_Botoes commands: 1 new record, 3 edit, 4 record shown.
+    Private Enum Botoes_Registro As Byte
+        Desbloqueado = 4
+    End Enum
+
     ''' <summary>
     ''' Loads the settlement item in Codigo_Pesquisado for the installment selected in the parent
     ''' form, fills every tab, totals the advances used and sets whether the record may be deleted.

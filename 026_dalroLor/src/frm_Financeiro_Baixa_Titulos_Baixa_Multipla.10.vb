@@ -7,6 +7,8 @@ Imports System.Text
 Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
     Inherits System.Windows.Forms.Form
 
+    Private Const Zero As Integer = 0
+
     ''' <summary>
     ''' If the advance history code is not numeric, the user is warned first and a CD_HISTORICO
     ''' greater than zero is then taken from TBL_CONTABIL_HISTORICO, so work can continue even

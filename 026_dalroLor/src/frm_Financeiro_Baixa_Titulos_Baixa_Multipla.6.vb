@@ -13,6 +13,12 @@ Imports Mivorio.Empresarial.Operacoes
 
 Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
 
+    ' Commands of Busca_DataHora_Servidor: 1 date, 3 time, 4 date and time.
+    Private Enum Busca_Data As Byte
+        DataCompleta = 1
+        Ambos = 4
+    End Enum
+
     Private Sub Baixar_Titulos()
         Try
 

@@ -3,6 +3,33 @@ Imports Mivorio.Empresarial.Bibliotecas
 Imports Mivorio.Empresarial.BD
 
 Public Class frm_Financeiro_Boletos_Comando
+
+    ' Banks in the order of ListaBancos.BancosAtendidos, which fills cmb_Boleto.
+    Private Enum Boleto
+        BRASIL
+        BRADESCO
+        CAIXA
+        HSBC
+        ITAU
+        SANTANDER
+        SICREDI
+        UNIBANCO
+        BANRISUL
+        SICOOB
+        REAL
+        CAIXA_SIGCB
+        MERCANTIL
+        SAFRA
+        CITIBANK
+        PARANÁ_BANCO
+        DAYCOVAL
+        VIACRED
+        SOFISA
+        SUL_INVEST
+        CECRED
+        SULCREDI
+        NORDESTE
+    End Enum
     '
     Dim Lista_De_Bancos As New FactoryBancos
     '

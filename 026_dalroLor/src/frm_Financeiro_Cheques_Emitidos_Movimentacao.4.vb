@@ -8,6 +8,11 @@ Imports MRG.Controls.UI
 Partial Public Class frm_Financeiro_Cheques_Emitidos_Movimentacao
     Inherits System.Windows.Forms.Form
 
+    ' The file imports enum types, which bring Enum.Format into scope; this keeps Format bound to Strings.Format.
+    Private Shared Function Format(Expression As Object, Optional Style As String = "") As String
+        Return Strings.Format(Expression, Style)
+    End Function
+
 #Region "Botões"
 
 #Region "Gravar"

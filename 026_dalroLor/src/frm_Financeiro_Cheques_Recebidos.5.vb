@@ -8,6 +8,12 @@ Imports Resources
 Partial Public Class frm_Financeiro_Cheques_Recebidos
     Inherits System.Windows.Forms.Form
 
+    ' Modes passed to ComFocus/SemFocus: 0 plain hint, 1 lookup hint / white back colour.
+    Private Enum TipoCampo As Byte
+        NUMERICO = 0
+        TEXTO = 1
+    End Enum
+
 #Region "DECLARAÇÕES"
 
 #End Region

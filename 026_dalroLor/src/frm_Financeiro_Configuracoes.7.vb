@@ -1,6 +1,10 @@
 Partial Public Class frm_Financeiro_Configuracoes
     Inherits System.Windows.Forms.Form
 
+    Private Shared Sub DoEvents()
+        Application.DoEvents()
+    End Sub
+
     ''' <summary>
     ''' Opens the history search with the "_Historicos_CR_Automatico" suffix. The same
     ''' "frm_Contabil_Historicos" lookup also serves the payables and cheque history fields, which

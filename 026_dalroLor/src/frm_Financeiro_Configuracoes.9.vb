@@ -3,6 +3,9 @@ Imports ADODB
 Partial Public Class frm_Financeiro_Configuracoes
     Inherits System.Windows.Forms.Form
 
+    ' Mode passed to ComFocus/SemFocus: lookup hint / white back colour.
+    Private Const Trim_ As Byte = 1
+
     ''' <summary>
     ''' Carteira Padrao Cheques Emitidos - KeyDown
     ''' </summary>

@@ -6,6 +6,14 @@ Imports Mivorio.Empresarial.TalsaRo
 Partial Public Class frm_Financeiro_Conta_Corrente
     Inherits Form
 
+    ' Controla_Botoes commands: 1 new record, 4 record shown (editing allowed).
+    Private Class Regras_Negocio
+        Public Enum Botao_Enum As Byte
+            Incluir = 1
+            Alterar = 4
+        End Enum
+    End Class
+
 #Region "Rotinas"
     Private Sub Localizar()
         Try

@@ -4,6 +4,14 @@ Imports Mivorio.Empresarial.Bibliotecas
 Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
     Inherits System.Windows.Forms.Form
 
+    ' Bank numbers (COMPE codes) returned by ObterNumeroBanco.
+    Private Enum NumerosBancos
+        BancoDoBrasil = 1
+        Santander = 33
+        Itau = 341
+        Safra = 422
+    End Enum
+
 #Region "Funções"
     Private Sub Carrega_Imagens()
         Try

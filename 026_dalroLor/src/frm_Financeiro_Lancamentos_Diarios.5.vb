@@ -4,6 +4,12 @@ Imports Mivorio.Empresarial.Entities
 Partial Public Class frm_Financeiro_Lancamentos_Diarios
     Inherits System.Windows.Forms.Form
 
+    ' Controla_Botoes commands: 1 new record, 3 edit, 4 record shown.
+    Private Enum EvOpcoes As Byte
+        Novo = 1
+        Localizar = 4
+    End Enum
+
     ''' <summary>
     ''' Loads the entry whose code is in Codigo_Pesquisado into the form. It fills codes and values
     ''' first, then the related descriptions, then the currency amounts.

@@ -5,6 +5,11 @@ Imports Mivorio.Empresarial.Entities.Financeiro
 Partial Public Class frm_Financeiro_Titulos_APagar_Parcelas
     Inherits Form
 
+    ' Controla_Botoes commands: 1 new record, 3 edit, 4 record shown.
+    Private Enum CHAMADA As Byte
+        LOCALIZAR = 4
+    End Enum
+
     ''' <summary>
     ''' Loads the instalment numbered Codigo_Pesquisado of the bill in ed_Lancamento into the edit
     ''' fields, then refreshes the total and the grid. Fields whose column is NULL keep whatever

@@ -13,6 +13,11 @@ Imports Mivorio.Empresarial.Utilitarios.Funcoes
 Partial Public Class frm_Financeiro_Titulos_APagar_Parcelas
     Inherits System.Windows.Forms.Form
 
+    ' Mode passed to ComFocus/SemFocus: lookup hint / white back colour.
+    Private Enum Formato_Campos As Byte
+        Moeda = 1
+    End Enum
+
     ''' <summary>
     ''' Renumbers the installments of this entry 1, 2, 3… in the order the rows are read. For
     ''' example, rows read as 1, 3, 4 become 1, 2, 3.

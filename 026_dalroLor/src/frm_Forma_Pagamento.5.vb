@@ -1,6 +1,11 @@
 Partial Public Class frm_Forma_Pagamento
     Inherits System.Windows.Forms.Form
 
+    ' Commands of Busca_DataHora_Servidor: 1 date, 3 time, 4 date and time.
+    Private Enum DataHoraServidor As Byte
+        BuscarDataHoraBD = 4
+    End Enum
+
 #Region "Rotinas"
 
     Private Sub Gravar(ByVal Comando As Byte)

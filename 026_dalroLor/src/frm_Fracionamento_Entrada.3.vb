@@ -9,6 +9,11 @@ Imports dalroLor.Variaveis
 Partial Public Class frm_Fracionamento_Entrada
     Inherits Form
 
+    ' The file imports enum types, which bring Enum.Format into scope; this keeps Format bound to Strings.Format.
+    Private Shared Function Format(Expression As Object, Optional Style As String = "") As String
+        Return Strings.Format(Expression, Style)
+    End Function
+
     Private Sub Excluir()
         Try
             If btn_Excluir.Enabled = False Then Return

@@ -7,6 +7,12 @@ Imports Mivorio.Empresarial.Design.ViewModels
 Partial Public Class frm_Importacao_Financeira
     Inherits System.Windows.Forms.Form
 
+    ' Modes passed to ComFocus/SemFocus: 0 plain hint, 1 lookup hint / white back colour.
+    Private Enum Classe_Escolhida As Byte
+        TEXT = 0
+        NUMBER = 1
+    End Enum
+
 #Region "Variaveis"
 #End Region
 

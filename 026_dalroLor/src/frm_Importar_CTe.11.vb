@@ -5,6 +5,11 @@ Imports Mivorio.Empresarial.Utilitarios
 Partial Public Class frm_Importar_CTe
     Inherits System.Windows.Forms.Form
 
+    ' Commands of Busca_DataHora_Servidor: 1 date, 3 time, 4 date and time.
+    Private Enum Enum_Tempo As Byte
+        Data = 1
+    End Enum
+
     ''' <summary>
     ''' Splits the entry total, minus retained taxes when both flags allow it, into one instalment
     ''' row per payment-term day. Returns False only when the user declines a zero total or an

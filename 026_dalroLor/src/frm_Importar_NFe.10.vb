@@ -4,6 +4,12 @@ Imports Mivorio.PequenasEmpresas.DocumentosEletronicos
 Partial Public Class frm_Importar_NFe
 	Inherits System.Windows.Forms.Form
 
+    ' Modes passed to ComFocus/SemFocus: 0 plain hint, 1 lookup hint / white back colour.
+    Private Enum Orientacao
+        Detalhe = 0
+        Centro = 1
+    End Enum
+
 	Private Sub txt_Carteira_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Carteira.GotFocus
 
 		ComFocus(Me, txt_Carteira, "Código da Carteira.", Orientacao.Centro)

@@ -10,6 +10,9 @@ Imports System.Reflection
 Partial Public Class frm_Integracao_WS_Mivorio_Tributario
     Inherits System.Windows.Forms.Form
 
+    Private Const MSG_CAMPO_VAZIO As String = "Campo Obrigatório"
+    Private Const MSG_DATA_INVALIDA As String = "Data Inválida!"
+
     ''' <summary>
     ''' Asks for confirmation, checks the screen fields, then runs each outgoing "other notes"
     ''' document found for the company, branch, emission period and optional series through

@@ -718,7 +718,7 @@ Partial Public Class frm_Materiais
                     If ObterTamanhoCorretoCodigo(txt_Codigo.Text) <= 999999999 Then
                         ' The Using block disposes the repository also when Exit Sub leaves from
                         ' inside it.
-                        Using repositorio As IRepositorioBase = New RepositorioBase()
+                        Using repositorio As IRepositorioBase = New Mivorio.Empresarial.Repositorio.RepositorioBase()
                             ' Codigo_Numerico_Sql places the code in the query as a number, not as
                             ' quoted text.
                             Dim quantidade = repositorio.BuscarPorQuery(Of Integer)(

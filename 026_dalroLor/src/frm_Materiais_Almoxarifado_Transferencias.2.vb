@@ -12,6 +12,11 @@ Imports Ninject
 Partial Public Class frm_Materiais_Almoxarifado_Transferencias
     Inherits System.Windows.Forms.Form
 
+    ' Mode passed to ComFocus/SemFocus: lookup hint / white back colour.
+    Private Enum Enum_CapsLock As Byte
+        Maiusculo = 1
+    End Enum
+
     Private Sub frm_Materiais_Almoxarifado_Transferencias_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         Try
             Select Case Variaveis.frm_Nome

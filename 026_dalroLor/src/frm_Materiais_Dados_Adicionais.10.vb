@@ -11,6 +11,12 @@ Imports Mivorio.Empresarial.Utilitarios
 Partial Public Class frm_Materiais_Dados_Adicionais
     Inherits Form
 
+    ' Modes passed to ComFocus (0 = plain hint) and SemFocus (1 = white back colour).
+    Private Enum Flag
+        Tipo_Texto = 0
+        Tipo_Numero = 1
+    End Enum
+
 #Region "Eventos Componentes"
 
     Private Sub txt_NrQuantidade_Dois_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_NrQuantidade_Dois.KeyPress

@@ -5,6 +5,12 @@ Imports Mivorio.Empresarial.Dominio.Entidades
 Partial Public Class frm_Materiais_Dados_Veiculos_Novos
     Inherits System.Windows.Forms.Form
 
+    ' Modes passed to ComFocus (S: plain hint) and SemFocus (N: white back colour).
+    Private Enum TeclasDeSeta
+        S = 0
+        N = 1
+    End Enum
+
     Private Sub PopularComboBoxTipoVeiculo()
         ' Lists every type whose validity window contains today. A missing start or end date
         ' leaves that side of the window open. The date goes in as the current culture's

@@ -3,6 +3,11 @@ Imports ADODB.CursorTypeEnum
 Imports ADODB.LockTypeEnum
 
 Public Class frm_Materiais_Estoque_Minimo_Filial
+
+    ' The file imports enum types, which bring Enum.Format into scope; this keeps Format bound to Strings.Format.
+    Private Shared Function Format(Expression As Object, Optional Style As String = "") As String
+        Return Strings.Format(Expression, Style)
+    End Function
     ''' <summary>
     ''' Holds the record currently on screen. Gravar updates through it and the copy to other
     ''' filiais reads from it.

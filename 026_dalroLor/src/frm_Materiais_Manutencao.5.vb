@@ -5,6 +5,14 @@ Imports System.Data.Linq.SqlClient
 Partial Public Class frm_Materiais_Manutencao
     Inherits System.Windows.Forms.Form
 
+    ' Modes passed to ComFocus/SemFocus: 0 plain hint, 1 lookup hint / white back colour.
+    Private Class Modulo
+        Public Enum TipoAlerta
+            Atencao = 0
+            Informacao = 1
+        End Enum
+    End Class
+
     ''' <summary>
     ''' Same pattern as the subgroup, group and product checks. The outcome is a description in the
     ''' label, an error icon with focus held, or a cleared label for non-numeric text.

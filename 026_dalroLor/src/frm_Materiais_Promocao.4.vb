@@ -197,11 +197,11 @@ Partial Public Class frm_Materiais_Promocao
                 If txt_Codigo.Enabled Then
                     txt_Codigo.Focus()
                 End If
-                Call Novo()
+                Call Novo(0)
                 Exit Sub
             ElseIf e.KeyCode = Cd_Salvar And e.Shift = 0 Then
                 e.Handled = False
-                Call Gravar()
+                Call Gravar(0)
                 Exit Sub
             ElseIf e.KeyCode = Cd_Pesquisar And e.Shift = 0 Then
                 e.Handled = False
@@ -211,7 +211,7 @@ Partial Public Class frm_Materiais_Promocao
                     If Not btn_Editar.Enabled Then
                         If Verifica_Localizar(lbl_ID.Text, "TBL_MATERIAIS_PROMOCAO", "CD_ID") Then
                             If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = MsgBoxResult.Yes Then
-                                Call Gravar()
+                                Call Gravar(0)
                             Else
                                 frm_Principal.ErrorProvider.Clear()
                             End If
@@ -331,7 +331,7 @@ Partial Public Class frm_Materiais_Promocao
 
             ' A new empty record is started only after permissions, connections and configuration
             ' are set.
-            Call Novo()
+            Call Novo(0)
 
         Catch ex As Exception
             Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
@@ -351,7 +351,7 @@ Partial Public Class frm_Materiais_Promocao
                             e.Cancel = True
                             Exit Sub
                         Case MsgBoxResult.Yes
-                            Call Gravar()
+                            Call Gravar(0)
                         Case MsgBoxResult.No
                             frm_Principal.ErrorProvider.Clear()
                             ' When the MDI parent is closing, the form is disposed here.

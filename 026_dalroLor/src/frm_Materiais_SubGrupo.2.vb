@@ -3,6 +3,9 @@ Imports ADODB
 Partial Public Class frm_Materiais_SubGrupo
     Inherits System.Windows.Forms.Form
 
+    Private Const Falso As Boolean = False
+    Private Const Verdadeiro As Boolean = True
+
 #Region "> Criação de Estruturas da Tabela Lógica..."
 
 #End Region

@@ -18,6 +18,12 @@ Imports Mivorio.Empresarial.Repositorio
 Partial Public Class frm_NFSe_Configuracoes
     Inherits Form
 
+    ' Controla_Botoes commands: 1 new record, 3 edit, 4 record shown.
+    Private Enum ModoBotao As Byte
+        Novo = 1
+        Localizar = 4
+    End Enum
+
 #Region "Rotinas"
 
     ''' <summary>

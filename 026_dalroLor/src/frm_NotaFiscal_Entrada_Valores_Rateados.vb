@@ -8,6 +8,11 @@ Imports ADODB.LockTypeEnum
 
 Public Class frm_NotaFiscal_Entrada_Valores_Rateados
 
+    ' The file imports enum types, which bring Enum.Format into scope; this keeps Format bound to Strings.Format.
+    Private Shared Function Format(Expression As Object, Optional Style As String = "") As String
+        Return Strings.Format(Expression, Style)
+    End Function
+
     Dim Index As String = "" ' Variável de recebimento do Índice do Grid
     Dim Editou As Boolean = False
     Dim Click_Grid As Boolean = False

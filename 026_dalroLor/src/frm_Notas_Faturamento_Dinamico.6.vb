@@ -119,7 +119,7 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
 
             Get_Classificacao_Entidade(codigoCliente, codigoLancamento)
 
-            Dim repositorio As RepositorioBase = RepositorioBaseEmpresarial.ObterInstancia
+            Dim repositorio As Mivorio.Empresarial.DBO.RepositorioBase = RepositorioBaseEmpresarial.ObterInstancia
 
             Dim produtos As Object = repositorio.BuscarPorQuery($"SELECT * FROM SEL_NFE_FATURAMENTO_TOTAIS_PRODUTOS WHERE CD_LANCAMENTO = {codigoLancamento}")
             Dim nota As Object = repositorio.BuscarPorQuery($"SELECT * FROM TBL_NOTAS_FATURAMENTO WHERE CD_LANCAMENTO = {codigoLancamento}")
@@ -162,7 +162,7 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
             lancamento = CStr(CLng(lancamento))
 
 
-            Dim repositorio As RepositorioBase = RepositorioBaseEmpresarial.ObterInstancia
+            Dim repositorio As Mivorio.Empresarial.DBO.RepositorioBase = RepositorioBaseEmpresarial.ObterInstancia
 
             Dim produtos As Object = repositorio.BuscarPorQuery($"SELECT * FROM SEL_NFE_FATURAMENTO_TOTAIS_PRODUTOS WHERE CD_LANCAMENTO = {lancamento}")
 
@@ -199,7 +199,7 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
     End Sub
 
     Private Function RetornarObservacaoExistente(ByVal codigoLancamento As Integer) As String
-        Dim repositorio As RepositorioBase = RepositorioBaseEmpresarial.ObterInstancia
+        Dim repositorio As Mivorio.Empresarial.DBO.RepositorioBase = RepositorioBaseEmpresarial.ObterInstancia
 
         Return repositorio.BuscarPorQuery(Of String)($"SELECT DS_OBS FROM TBL_NOTAS_FATURAMENTO WHERE CD_LANCAMENTO = {codigoLancamento}")
     End Function

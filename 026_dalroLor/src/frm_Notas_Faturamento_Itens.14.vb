@@ -22,6 +22,14 @@ Imports Mivorio.Empresarial.Utilitarios.Enums.Faturamento
 Partial Public Class frm_Notas_Faturamento_Itens
     Inherits System.Windows.Forms.Form
 
+    ' Mode passed to ComFocus/SemFocus: lookup hint / white back colour.
+    Private Enum EDatas As Byte
+        Data = 1
+    End Enum
+
+    Private Const Falso As Boolean = False
+    Private Const Verdadeiro As Boolean = True
+
 #Region "Variaveis Staticas"
 
     Dim X_Permite_Alterar_Vendedor As Boolean

@@ -60,7 +60,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
         Try
             If TbPermissoes.Fields("X_Alterar").Value = True Then
                 If btn_Editar.Enabled = False Then
-                    Select Case MsgBox(Me.Text & " não salvo." & Chr(13) & "Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.DefaultButton3 + MsgBoxStyle.OkCancel + MsgBoxStyle.AbortRetryIgnore, Application.Info.Title)
+                    Select Case MsgBox(Me.Text & " não salvo." & Chr(13) & "Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.DefaultButton3 + MsgBoxStyle.OkCancel + MsgBoxStyle.AbortRetryIgnore, My.Application.Info.Title)
                         Case MsgBoxResult.Cancel : e.Cancel = True : Exit Sub
                         Case MsgBoxResult.Yes : Call Gravar(0)
                         Case MsgBoxResult.No
@@ -123,7 +123,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
                 ' For an existing record in edit mode, answering No opens the payment screen
                 ' against the last saved version.
                 If TbPermissoes.Fields("X_ALTERAR").Value = True AndAlso btn_Editar.Enabled = False Then
-                    If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, Application.Info.Title) = MsgBoxResult.Yes Then Call Gravar(0)
+                    If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then Call Gravar(0)
                 End If
             End If
             Variaveis.frm_Nome = Me.Name
@@ -149,7 +149,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
                 If Not IsNumeric(lbl_Cod.Text) Then Exit Sub
             Else
                 If TbPermissoes.Fields("X_ALTERAR").Value = True AndAlso btn_Editar.Enabled = False Then
-                    If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, Application.Info.Title) = MsgBoxResult.Yes Then Call Gravar(0)
+                    If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then Call Gravar(0)
                 End If
             End If
             Variaveis.frm_Nome = Me.Name : Variaveis.frm_Chamou = "frm_Notas_Faturamento_NFSe"
@@ -204,7 +204,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
             End If
 
             If ed_VlTotalNF.Text <= 0 Then
-                MsgBox("Lançamento Atual Igual a 0 (Zero). Processo não pode ser Realizado.", MsgBoxStyle.Exclamation, Application.Info.Title)
+                MsgBox("Lançamento Atual Igual a 0 (Zero). Processo não pode ser Realizado.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                 Exit Sub
             End If
 
@@ -215,7 +215,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
             ' one aborts issuing. Users without an account skip the check.
             Dim possuiContaCorrente = _repositorioUsuario.ObterUsuario(Integer.Parse(Variaveis.Codigo_Usuario.ToString)).CodigoContaCorrente > 0
             If possuiContaCorrente Then
-                If historicoCaixa Is Nothing AndAlso MsgBox(RetornarTextoAberturaCaixa(), MsgBoxStyle.YesNo + MsgBoxStyle.Question, Application.Info.Title) = MsgBoxResult.Yes Then
+                If historicoCaixa Is Nothing AndAlso MsgBox(RetornarTextoAberturaCaixa(), MsgBoxStyle.YesNo + MsgBoxStyle.Question, My.Application.Info.Title) = MsgBoxResult.Yes Then
                     CadastrarHistoricoCaixa()
                 ElseIf historicoCaixa Is Nothing Then
                     Return
@@ -307,7 +307,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
             ' Status 2 or above means the note was already invoiced, so neither preview nor issue
             ' may run.
             If ed_Status.Text >= 2 Then
-                MsgBox("Não é permitido realizar o Processo, Nota já foi Faturada.", MsgBoxStyle.Exclamation, Application.Info.Title) : Exit Function
+                MsgBox("Não é permitido realizar o Processo, Nota já foi Faturada.", MsgBoxStyle.Exclamation, My.Application.Info.Title) : Exit Function
             End If
 
             frm_Principal.st_Status.Text = "Preparando Objeto NFSe."
@@ -363,7 +363,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
                 End If
 
                 If Not conexaoDoc.GetDadosServicos(Variaveis.Codigo_Empresa, Variaveis.Codigo_Filial, lbl_Cod.Text) Then
-                    MsgBox("Não foi possível obter os dados dos serviços.", MsgBoxStyle.Exclamation, Application.Info.Title)
+                    MsgBox("Não foi possível obter os dados dos serviços.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                     Exit Function
                 End If
 
@@ -376,7 +376,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
                         ' Itaqua cannot be issued unless NUMERONFSE is already stored for this
                         ' note.
                         If String.IsNullOrWhiteSpace(numeroNFSE) Then
-                            MsgBox("Nota fiscal Itaqua sem o valor da tag NUMERONFSE!", MsgBoxStyle.Exclamation, Application.Info.Title)
+                            MsgBox("Nota fiscal Itaqua sem o valor da tag NUMERONFSE!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                             Exit Function
                         End If
 
@@ -409,7 +409,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
                 End If
 
                 If String.IsNullOrWhiteSpace(numeroNFSE) Then
-                    MsgBox("Não foi possível obter o Número da NFSe.", MsgBoxStyle.Critical, Application.Info.Title)
+                    MsgBox("Não foi possível obter o Número da NFSe.", MsgBoxStyle.Critical, My.Application.Info.Title)
                     Exit Function
                 End If
             End If
@@ -499,11 +499,11 @@ Partial Public Class frm_Notas_Faturamento_NFSe
             ' with no protocol, status or receivable written.
             Select Case retorno.Erro
                 Case ERRO_NFSE.AMBIENTE_HOMOLOGACAO
-                    MsgBox(retorno.Mensagem, MsgBoxStyle.Exclamation, Application.Info.Title)
+                    MsgBox(retorno.Mensagem, MsgBoxStyle.Exclamation, My.Application.Info.Title)
                 Case ERRO_NFSE.ERRO_GERACAO,
                      ERRO_NFSE.ERRO_ENVIO
                     X_Gravar = False
-                    MsgBox(retorno.Mensagem, MsgBoxStyle.Exclamation, Application.Info.Title)
+                    MsgBox(retorno.Mensagem, MsgBoxStyle.Exclamation, My.Application.Info.Title)
                     Exit Function
                 Case ERRO_NFSE.NAO_INFORMADO
                     ' The protocol is stored as soon as one is found, before success is confirmed,
@@ -579,7 +579,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
                                         GoTo padraoCampinas
                                     End If
 
-                                    MsgBox("Formato da resposta divergente.", vbOKOnly, Application.Info.Title)
+                                    MsgBox("Formato da resposta divergente.", vbOKOnly, My.Application.Info.Title)
                                 Else
 padraoCampinas:                     cls_Certificado.Grava_Local_PDF_NFSE(caminhoLogo, retorno.XmlConsulta, filialntfe.CodigoMunicipio, _repositorioNota.ObterNumeroNFSE(lbl_Cod.Text))
                                 End If
@@ -620,7 +620,7 @@ padraoCampinas:                     cls_Certificado.Grava_Local_PDF_NFSE(caminho
                                 ' Only Itaqua shows the detailed description. Other municipalities
                                 ' record it without a message.
                                 Call Gravar_Descricao_Detalhada(retorno.Mensagem, conexaoDoc.Documento.CodigoMunicipio, Wk_Descricao_Detalhada)
-                                MsgBox(Wk_Descricao_Detalhada, MsgBoxStyle.Exclamation, Application.Info.Title)
+                                MsgBox(Wk_Descricao_Detalhada, MsgBoxStyle.Exclamation, My.Application.Info.Title)
                             Else
                                 Call Gravar_Descricao_Detalhada(retorno.Mensagem, conexaoDoc.Documento.CodigoMunicipio, Nothing)
                             End If
@@ -641,10 +641,10 @@ padraoCampinas:                     cls_Certificado.Grava_Local_PDF_NFSE(caminho
 
                                 End Select
 
-                                MsgBox(retorno.Mensagem, MsgBoxStyle.Exclamation, Application.Info.Title)
+                                MsgBox(retorno.Mensagem, MsgBoxStyle.Exclamation, My.Application.Info.Title)
                             Else
                                 cls_Certificado.Grava_Local_PDF_NFSE(caminhoLogo, retorno.xml, filialntfe.CodigoMunicipio, _repositorioNota.ObterNumeroNFSE(lbl_Cod.Text))
-                                MsgBox(cls_Certificado.NOTA_FATUCAO_SUCESSO, MsgBoxStyle.Information, Application.Info.Title)
+                                MsgBox(cls_Certificado.NOTA_FATUCAO_SUCESSO, MsgBoxStyle.Information, My.Application.Info.Title)
                             End If
                             ' Every outcome that is neither success nor duplicate ends here,
                             ' before the status, receivable and slip steps.
@@ -796,7 +796,7 @@ padraoCampinas:                     cls_Certificado.Grava_Local_PDF_NFSE(caminho
 
             ' Discontinued APIs are refused before any other check runs.
             If {ETipoApiNfse.FocusNfe, ETipoApiNfse.SimplNfe}.Contains(_configuracaoNfse.UtilizaApi) Then
-                MsgBox(RetornarTextoApiDescontinuada, vbExclamation, Application.Info.Title)
+                MsgBox(RetornarTextoApiDescontinuada, vbExclamation, My.Application.Info.Title)
                 Exit Sub
             End If
 
@@ -851,7 +851,7 @@ padraoCampinas:                     cls_Certificado.Grava_Local_PDF_NFSE(caminho
             ' Or evaluates both sides, so the status comparison runs even when the document is not
             ' numeric.
             If Not IsNumeric(ed_Documento.Text) Or (ed_Status.Text <> 2) Then
-                MsgBox("Lançamento Atual ainda não foi Faturado. Processo não pode ser Realizado.", MsgBoxStyle.Exclamation, Application.Info.Title)
+                MsgBox("Lançamento Atual ainda não foi Faturado. Processo não pode ser Realizado.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                 Exit Sub
             End If
 

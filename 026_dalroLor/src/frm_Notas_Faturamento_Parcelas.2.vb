@@ -15,6 +15,19 @@ Imports dalroLor.Funcoes
 Partial Public Class frm_Notas_Faturamento_Parcelas
     Inherits System.Windows.Forms.Form
 
+    ' Habilita_Campo modes (1 edit, 2 read-only) and Controla_Botoes commands (1 new, 3 edit, 4 record shown).
+    Private Class Enumerados
+        Public Enum MyEnum As Byte
+            HABILITA = 1
+            DESABILITA = 2
+        End Enum
+        Public Enum Tipo_Botao As Byte
+            NOVO = 1
+            ALTERAR = 3
+            SALVAR = 4
+        End Enum
+    End Class
+
 #Region "Segurança do Sistema"
     Private Function Get_Permissao_User_OLD() As Byte
         Try

@@ -1,6 +1,15 @@
 Partial Public Class frm_Notas_Faturamento_Parcelas
     Inherits System.Windows.Forms.Form
 
+    ' Commands of Novo/Gravar (0 from the buttons, 2 after delete) and Controla_Botoes (1 new, 4 record shown).
+    Private Enum Acao As Byte
+        Codigo_Padrao = 0
+        Alterar = 0
+        Novo_Registro = 1
+        Limpar_Campos = 2
+        Localizar_Parcela = 4
+    End Enum
+
 #Region "Variáveis Locais"
 
 #End Region

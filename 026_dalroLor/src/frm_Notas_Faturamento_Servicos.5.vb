@@ -6,6 +6,11 @@ Imports Mivorio.FormBase.Core.Interfaces
 Partial Public Class frm_Notas_Faturamento_Servicos
     Inherits System.Windows.Forms.Form
 
+    ' Controla_Botoes commands: 1 new record, 3 edit, 4 record shown.
+    Private Enum UcBase As Byte
+        Novo = 1
+    End Enum
+
     Public Function IsPermitirAlterar() As Boolean
 
         ' The cancelled, denied and unusable checks run first; the Faturada and Importada status

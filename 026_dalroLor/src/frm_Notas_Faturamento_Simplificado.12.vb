@@ -153,7 +153,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
         If ConsultarStatusLancamentoDocumento() = Utilitarios.Enums.Faturamento.EStatusLancamento.Faturado And Not X_NFe And Not X_NFSe Then
             MsgBox("Atenção!. O Documento Atual já se Encontra Faturado.",
                     vbInformation + vbOKOnly, My.Application.Info.Title)
-            Relatorio()
+            Relatorio(0)
             Return True
         Else
             Return False

@@ -102,7 +102,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
             End If
 
             If Not IsNumeric(lbl_Cod.Text) Then
-                Gravar()
+                Gravar(0)
                 If Not IsNumeric(lbl_Cod.Text) Then
                     Exit Sub
                 End If

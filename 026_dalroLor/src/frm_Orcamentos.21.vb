@@ -56,7 +56,7 @@ Partial Public Class frm_Orcamentos
                     ' the items prompt.
                     If TbPermissoes.Fields("X_ALTERAR").Value = True Then
                         If Not btn_Editar.Enabled Then
-                            If MsgBox("Salvar Registro?", vbQuestion + vbYesNo + vbDefaultButton2, Application.Info.Title) = vbYes Then
+                            If MsgBox("Salvar Registro?", vbQuestion + vbYesNo + vbDefaultButton2, My.Application.Info.Title) = vbYes Then
                                 If IsNumeric(lbl_Cod.Text) Then
 
                                     Dim Nr_Cup As String = ""
@@ -67,7 +67,7 @@ Partial Public Class frm_Orcamentos
                                                                 "CD_DAV = " & lbl_Cod.Text, "", "")
 
                                     If IsNumeric(Nr_Cup) Then
-                                        MsgBox("Existe Cupom Fiscal Vinculado ao Orçamento Atual! Impossível Alterar." & vbCrLf & "Cupom Fiscal Nr.: " & Nr_Cup, vbExclamation, Application.Info.Title)
+                                        MsgBox("Existe Cupom Fiscal Vinculado ao Orçamento Atual! Impossível Alterar." & vbCrLf & "Cupom Fiscal Nr.: " & Nr_Cup, vbExclamation, My.Application.Info.Title)
                                         ' After the warning the record is loaded again through
                                         ' Codigo_Pesquisado and Localizar, so the edits typed on
                                         ' screen are replaced by the stored quote and nothing is
@@ -104,7 +104,7 @@ Partial Public Class frm_Orcamentos
                     ' A disabled btn_Salvar is read as the saved state. The items prompt appears
                     ' only then, so it never opens over pending edits.
                     If Not btn_Salvar.Enabled Then
-                        If MsgBox("Deseja Informar os Itens?", vbQuestion + vbYesNo, Application.Info.Title) = vbYes Then
+                        If MsgBox("Deseja Informar os Itens?", vbQuestion + vbYesNo, My.Application.Info.Title) = vbYes Then
                             btn_Detalhamento_Itens_Click(Me, e)
                         End If
                     End If

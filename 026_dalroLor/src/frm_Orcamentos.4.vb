@@ -10,6 +10,14 @@ Imports Mivorio.Empresarial.Repositorio
 Partial Public Class frm_Orcamentos
     Inherits System.Windows.Forms.Form
 
+    ' Controla_Botoes commands: 1 new record, 3 edit.
+    Private Enum Type_Botoes As Byte
+        NovoProduto = 1
+    End Enum
+    Private Enum Type_BotoesEditar As Byte
+        Altera = 3
+    End Enum
+
 #Region "DECLARAÇÃO DE INSTANCIAS"
 
 #End Region

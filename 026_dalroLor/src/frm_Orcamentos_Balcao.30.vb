@@ -16,6 +16,13 @@ Imports Mivorio.Empresarial.Repositorio.Faturamentos.PedidosVenda
 Partial Public Class frm_Orcamentos_Balcao
     Inherits System.Windows.Forms.Form
 
+    ' NR_METODO_DESCONTO_RATEADO, as cmbMetodoDescontoRateado lists it: both, products, services.
+    Private Enum MetodoDescontoRateado
+        Cabecalho = 0
+        ApenasProdutos = 1
+        ApenasServicos = 2
+    End Enum
+
 #Region " Controles Genéricos "
 
 

@@ -18,6 +18,12 @@ Imports Ninject
 Partial Public Class frm_Orcamentos_Servicos
     Inherits Form
 
+    ' Minimum measures of the service read with the product; below them the item is charged at the minimum.
+    Public Nr_Largura_Minima_Produto As String = "0"
+    Public Nr_Altura_Minima_Produto As String = "0"
+    Public Nr_Metro_Quadrado_Minimo_Produto As String = "0"
+    Private _condicaoEspecialServicoAnterior As Boolean = False
+
     ''' <summary>
     ''' Order matters. The recordsets get their connection and client cursor before the header and
     ''' totals load. The payment-term index is computed before Novo or Localizar runs.

@@ -4,6 +4,11 @@ Imports dalroLor.ConexaoBd
 Partial Public Class frm_Ordem_Producao_Terceiros
     Inherits System.Windows.Forms.Form
 
+    ' Commands of Busca_DataHora_Servidor: 1 date, 3 time, 4 date and time.
+    Private Enum Tipo_Busca_Data As Byte
+        Somente_Data = 1
+    End Enum
+
 
     ''' <summary>
     ''' Returns 0 on every path. Its effect is the title change and leaving TbPermissoes open, which

@@ -25,6 +25,11 @@ Imports Mivorio.Empresarial.Utilitarios
 Partial Public Class frm_Ordem_Servico
     Inherits System.Windows.Forms.Form
 
+    ' Runs a statement on the given connection, as the other screens do with CnBanco.Execute.
+    Private Sub Conexao_ExecutarSQL(ByVal Conexao As ADODB.Connection, ByVal Comando As String)
+        Conexao.Execute(Comando)
+    End Sub
+
 #Region "Gera_Nota_Venda"
 
     Private Sub Gera_Nota_Venda()

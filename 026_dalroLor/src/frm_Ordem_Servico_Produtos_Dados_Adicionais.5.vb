@@ -1,6 +1,11 @@
 Partial Public Class frm_Ordem_Servico_Produtos_Dados_Adicionais
     Inherits System.Windows.Forms.Form
 
+    ' Controla_Botoes commands: 1 new record, 3 edit, 4 record shown.
+    Private Enum Tipo_Acao As Byte
+        Visualizar = 4
+    End Enum
+
     ''' <summary>
     ''' Searches for the item whose CD_ID is in Codigo_Pesquisado and fills every production stage
     ''' on the form with its codes, times, notes and flags, then loads the header and sets the

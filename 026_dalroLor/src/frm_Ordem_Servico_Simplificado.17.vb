@@ -3,7 +3,6 @@ Imports System.Windows.Forms.ListView
 Imports CrystalDecisions.CrystalReports.Engine
 Imports CrystalDecisions.Shared
 Imports MRG.Controls.UI
-Imports System.Drawing.SystemIcons
 Imports System.Data.SqlClient
 
 Partial Public Class frm_Ordem_Servico_Simplificado

@@ -50,6 +50,11 @@ Imports Mivorio.Empresarial.Repositorio.ReformaTributaria
 Partial Public Class frm_Ordem_Servico_Simplificado
     Inherits System.Windows.Forms.Form
 
+    ' The file imports enum types, which bring Enum.Format into scope; this keeps Format bound to Strings.Format.
+    Private Shared Function Format(Expression As Object, Optional Style As String = "") As String
+        Return Strings.Format(Expression, Style)
+    End Function
+
     Private Sub frm_Ordem_Servico_Simplificado_Load(sender As Object, e As EventArgs)
         Dim tabOrder As New nMivorio.TabOrder.TabOrderManager(Me)
         Try

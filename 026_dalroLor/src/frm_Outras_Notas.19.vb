@@ -39,7 +39,7 @@ Partial Public Class frm_Outras_Notas
                 ' Starting a new record leaves quick-return mode, which Shown may have switched
                 ' on.
                 devolucaoRapida = False
-                Call Novo()
+                Call Novo(0)
 
                 ' Focus is moved only when txt_Codigo is enabled.
                 If txt_Codigo.Enabled = True Then txt_Codigo.Focus()
@@ -47,7 +47,7 @@ Partial Public Class frm_Outras_Notas
             ElseIf e.KeyCode = Cd_Salvar And e.Shift = 0 Then
                 e.Handled = False
 
-                Call Gravar()
+                Call Gravar(0)
 
             ElseIf e.KeyCode = Cd_Pesquisar And e.Shift = 0 Then
                 e.Handled = False
@@ -61,7 +61,7 @@ Partial Public Class frm_Outras_Notas
                             If MsgBox("Salvar Registro?", _
                                        MsgBoxStyle.DefaultButton2 + MsgBoxStyle.Question + MsgBoxStyle.YesNo, _
                                        My.Application.Info.Title) = MsgBoxResult.Yes Then
-                                Call Gravar()
+                                Call Gravar(0)
                             Else
                                 frm_Principal.ErrorProvider.Clear()
                             End If
@@ -409,7 +409,7 @@ Partial Public Class frm_Outras_Notas
             _fcpServico = New Negocios.Fcp.FcpServico(_contexto, Codigo_Filial, Codigo_Empresa)
 
             ' Novo runs only after every service above is created and every setting is read.
-            Call Novo()
+            Call Novo(0)
 
 
             ' Runs the series validation by hand, so the default series read from the billing

@@ -8,6 +8,8 @@ Imports System.ComponentModel
 ''' </summary>
 Public Class frm_Outras_Notas_Copia_Declaracao_Adicao
 
+    Private Const Vazio As String = ""
+
 #Region "Variáveis Módulo"
     ''' <summary>
     ''' The ADODB recordsets belong to the form and are closed in FormClosed.

@@ -8,6 +8,8 @@ Imports Mivorio.Empresarial.Servico.DocumentosEdoc
 Partial Public Class frm_Outras_Notas_Dinamico
     Inherits System.Windows.Forms.Form
 
+    Private Const Vazio As String = ""
+
     Private Sub txt_Carteira_Validating(sender As Object, e As CancelEventArgs) Handles txt_Carteira.Validating
         Try
             ' Text equal to txt_DescCampo skips the lookup and leaves the label and error icon as

@@ -1,6 +1,12 @@
 Imports ADODB
 Imports System.ComponentModel
 Public Class frm_Outras_Notas_Exportacao
+
+    ' Commands of Busca_DataHora_Servidor: 1 date, 3 time, 4 date and time.
+    Private Enum Comandos As Byte
+        DataAtual = 1
+        DataCompleta = 4
+    End Enum
     ''' <summary>
     ''' Holds the item row being shown. It stays open between Localizar and Gravar so a save updates
     ''' that same row.

@@ -8,6 +8,12 @@ Imports System.ComponentModel
 
 Public Class frm_Outras_Notas_Itens_Declaracao_Importacao_Adicao
 
+    ' Habilita_Campo modes: 1 edit, 2 read-only.
+    Private Enum TipoCampo As Byte
+        tpEditTexto = 1
+        tpTexto = 2
+    End Enum
+
 #Region "Variaveis Globais"
 
     Dim TbImportacao As New ADODB.Recordset

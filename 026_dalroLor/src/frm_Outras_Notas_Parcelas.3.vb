@@ -5,6 +5,10 @@ Imports ADODB
 Partial Public Class frm_Outras_Notas_Parcelas
     Inherits System.Windows.Forms.Form
 
+    Private Const Mensagem_Padrao As String = "Pronto."
+    ' Installment number and value passed to Atualiza_Valor_Parcelas when all installments are recalculated.
+    Private Const Codigo_Operacao_Financeira As String = "0"
+
     Private Sub Cancelar()
         Try
             If IsNumeric(ed_NrParcela.Text) Then

@@ -3,6 +3,12 @@ Imports ADODB
 Partial Public Class frm_PDV_ReducaoZ
     Inherits System.Windows.Forms.Form
 
+    ' Controla_Botoes commands: 1 new record, 3 edit, 4 record shown.
+    Private Enum Status_Menu As Byte
+        NOVO = 1
+        EDITAR = 3
+    End Enum
+
     ''' <summary>
     ''' Loads this form's permission row for the current user into TbPermissoes. Controla_Botoes and
     ''' Relatorio read its X_INCLUIR, X_ALTERAR and X_EXCLUIR fields, so it must be opened before

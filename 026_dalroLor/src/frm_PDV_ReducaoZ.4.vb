@@ -13,6 +13,11 @@ Imports Mivorio.Empresarial.BD
 Partial Public Class frm_PDV_ReducaoZ
     Inherits System.Windows.Forms.Form
 
+    ' The file imports enum types, which bring Enum.Format into scope; this keeps Format bound to Strings.Format.
+    Private Shared Function Format(Expression As Object, Optional Style As String = "") As String
+        Return Strings.Format(Expression, Style)
+    End Function
+
 #Region "Validar Lancamento"
 
     ''' <summary>

@@ -43,7 +43,7 @@ Partial Public Class frm_Pedidos
             End If
 
             If Trim(vMsg_Erro) <> "" Then
-                MsgBox(vMsg_Erro, 48, Application.Info.Title)
+                MsgBox(vMsg_Erro, 48, My.Application.Info.Title)
                 Exit Sub
             End If
 
@@ -421,7 +421,7 @@ Partial Public Class frm_Pedidos
                     ' An empty result only raises a message when a type filter is configured;
                     ' without one it ends silently.
                     If Trim(Ds_Tipo_Item_OP) <> "" Then
-                        MsgBox("Nenhum Produto Localizado para Gerar Ordem de Produção!" & vbNewLine & "Tipo de Item Configurado: " & Ds_Tipo_Item_OP & vbNewLine & "Verifique as Configurações do Pedido.", 48, Application.Info.Title)
+                        MsgBox("Nenhum Produto Localizado para Gerar Ordem de Produção!" & vbNewLine & "Tipo de Item Configurado: " & Ds_Tipo_Item_OP & vbNewLine & "Verifique as Configurações do Pedido.", 48, My.Application.Info.Title)
                     End If
 
                 End If
@@ -452,7 +452,7 @@ Partial Public Class frm_Pedidos
 
                 End If
 
-                MsgBox(vMsg_Erro, 64, Application.Info.Title)
+                MsgBox(vMsg_Erro, 64, My.Application.Info.Title)
 
             End If
 

@@ -39,6 +39,12 @@ Imports Pedido = Mivorio.Empresarial.Entities.Pedido
 Partial Class frm_Pedidos
     Inherits System.Windows.Forms.Form
 
+    ' Commands of Busca_DataHora_Servidor: 1 date, 3 time, 4 date and time.
+    Private Enum TipoDataHora As Byte
+        Data = 1
+        Horas = 3
+    End Enum
+
 #Region "Declaração de Variáveis e Controles"
 
 #End Region

@@ -183,7 +183,7 @@ Partial Public Class frm_Pedidos
             End If
 
             If Not IsNumeric(lbl_Cod.Text) Then
-                Gravar()
+                Gravar(0)
                 If Not IsNumeric(lbl_Cod.Text) Then
                     Exit Sub
                 End If
@@ -191,7 +191,7 @@ Partial Public Class frm_Pedidos
                 If TbPermissoes.Fields("X_ALTERAR").Value = True Then
                     If Not btn_Editar.Enabled Then
                         If MsgBox("Salvar Registro?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, My.Application.Info.Title) = MsgBoxResult.Yes Then
-                            Gravar()
+                            Gravar(0)
                         End If
                     End If
                 End If

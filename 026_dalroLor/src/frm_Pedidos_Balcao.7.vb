@@ -222,7 +222,7 @@ Partial Public Class frm_Pedidos_Balcao
             Call Carrega_Totais_NF()
             Call Carrega_Grid_Itens()
             Call Controla_Botoes(4)
-            Call Get_Verifica_Percentual_Desconto_FrPagto(OnFocus:=False, OnMousePosition:=True, bytAutorizado:=1)
+            Call Get_Verifica_Percentual_Desconto_FrPagto(False, True, 1)
 
             Call ConfigurarLabelToolTipSaldoFlex(txt_Vendedor.Text, lbkSaldoVendedor, toolTipParaLabel)
 

@@ -8,6 +8,12 @@ Imports Mivorio.Empresarial.Negocios
 Imports Ninject
 
 Public Class frm_Pedidos_Dados_Agropecuarios
+
+    ' Habilita_Campo modes: 1 edit, 2 read-only.
+    Private Enum enumHabilita As Byte
+        Habilita = 1
+        Desabilita = 2
+    End Enum
     Private TabelaDadosAgropecuarios As New Recordset
     Private TbPermissoes As New Recordset
     Private Linha_Atual As Integer

@@ -1,6 +1,19 @@
 Partial Public Class frm_Pedidos_Parcelas
     Inherits System.Windows.Forms.Form
 
+    ' Novo command that neither prompts to save (0) nor closes the recordset (2).
+    Private Enum TipoCarga As Byte
+        Nao_Limpa_Form = 1
+    End Enum
+
+    ' Habilita_Campo modes: 1 edit, 2 read-only.
+    Private Enum TipoCampo As Byte
+        PreenchimentoForcado = 1
+        NaoEditavel = 2
+    End Enum
+    ' Installment number and value passed to Atualiza_Valor_Parcelas when all installments are recalculated.
+    Private Const Glb_Abrir_Tabela_Apenas_Uma As String = "0"
+
     ''' <summary>
     ''' Sets fields and toolbar buttons for a screen state: 1 new record, 2 waiting for the user (no
     ''' change), 3 editing, 4 browsing. Any other value changes no buttons and only updates the

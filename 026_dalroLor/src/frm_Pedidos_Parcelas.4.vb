@@ -1,6 +1,11 @@
 Partial Public Class frm_Pedidos_Parcelas
     Inherits System.Windows.Forms.Form
 
+    ' Controla_Botoes commands: 1 new record, 3 edit, 4 record shown.
+    Private Enum tipo_Botao As Byte
+        b_Inicio = 4
+    End Enum
+
     'Objeto ADO
 
     Private Sub Gravar(ByVal Comando As Byte)

@@ -3,6 +3,8 @@ Imports System.Data.OleDb
 Partial Public Class frm_Pedidos_Parcelas
     Inherits System.Windows.Forms.Form
 
+    Private Const str_Limpa_Status As String = "Pronto."
+
     Private Sub Novo(ByVal Comando As Byte)
         Try
             ' While X_Finalizacao is True, no new record can be started.

@@ -238,9 +238,9 @@ Partial Public Class frm_Pedidos_Parcelas
     Private Sub btn_Novo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Novo.Click
 
         Try
-            ' Each toolbar button only sends its shortcut keys wrapped in Enter_Tab. The action
+            ' Each toolbar button only sends its shortcut keys wrapped in braces. The action
             ' runs wherever those keys are handled, so changing a shortcut changes the button too.
-            SendKeys.Send(Enter_Tab & Busca_Descricao_Tecla(Cd_Novo) & Enter_Tab)
+            SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Novo) & "}")
         Catch Ex As Exception
             Trata_Erros(Ex.Message & " - " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
@@ -250,7 +250,7 @@ Partial Public Class frm_Pedidos_Parcelas
     Private Sub btn_Editar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Editar.Click
 
         Try
-            SendKeys.Send(Enter_Tab & Busca_Descricao_Tecla(Cd_Editar) & Enter_Tab)
+            SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Editar) & "}")
         Catch Ex As Exception
             Trata_Erros(Ex.Message & " - " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
@@ -260,7 +260,7 @@ Partial Public Class frm_Pedidos_Parcelas
     Private Sub btn_Excluir_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Excluir.Click
 
         Try
-            SendKeys.Send(Enter_Tab & Busca_Descricao_Tecla(Cd_Excluir) & Enter_Tab)
+            SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Excluir) & "}")
         Catch Ex As Exception
             Trata_Erros(Ex.Message & " - " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
@@ -270,7 +270,7 @@ Partial Public Class frm_Pedidos_Parcelas
     Private Sub btn_Imprimir_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Imprimir.Click
 
         Try
-            SendKeys.Send(Enter_Tab & Busca_Descricao_Tecla(Cd_Imprimir) & Enter_Tab)
+            SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Imprimir) & "}")
         Catch Ex As Exception
             Trata_Erros(Ex.Message & " - " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
@@ -280,7 +280,7 @@ Partial Public Class frm_Pedidos_Parcelas
     Private Sub btn_Salvar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Salvar.Click
 
         Try
-            SendKeys.Send(Enter_Tab & Busca_Descricao_Tecla(Cd_Salvar) & Enter_Tab)
+            SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Salvar) & "}")
         Catch Ex As Exception
             Trata_Erros(Ex.Message & " - " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
@@ -290,7 +290,7 @@ Partial Public Class frm_Pedidos_Parcelas
     Private Sub btn_Cancelar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Cancelar.Click
 
         Try
-            SendKeys.Send(Enter_Tab & Busca_Descricao_Tecla(Cd_Cancelar) & Enter_Tab)
+            SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Cancelar) & "}")
         Catch Ex As Exception
             Trata_Erros(Ex.Message & " - " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
@@ -300,7 +300,7 @@ Partial Public Class frm_Pedidos_Parcelas
     Private Sub btn_Ajuda_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Ajuda.Click
 
         Try
-            SendKeys.Send(Enter_Tab & Busca_Descricao_Tecla(Cd_Ajuda) & Enter_Tab)
+            SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Ajuda) & "}")
         Catch Ex As Exception
             Trata_Erros(Ex.Message & " - " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
@@ -310,7 +310,7 @@ Partial Public Class frm_Pedidos_Parcelas
     Private Sub btn_Informacao_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Informacao.Click
 
         Try
-            SendKeys.Send(Enter_Tab & Busca_Descricao_Tecla(Cd_InfoTab) & Enter_Tab)
+            SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_InfoTab) & "}")
         Catch Ex As Exception
             Trata_Erros(Ex.Message & " - " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
@@ -320,7 +320,7 @@ Partial Public Class frm_Pedidos_Parcelas
     Private Sub btn_Sair_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Sair.Click
 
         Try
-            SendKeys.Send(Enter_Tab & Busca_Descricao_Tecla(Cd_Sair) & Enter_Tab)
+            SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Sair) & "}")
         Catch Ex As Exception
             Trata_Erros(Ex.Message & " - " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try

@@ -5,6 +5,12 @@ Imports System.Text
 Partial Public Class frm_Pedidos_Rapido
     Inherits System.Windows.Forms.Form
 
+    ' Modes passed to ComFocus: 0 plain hint, 1 lookup hint.
+    Private Enum TIPO_CAMPO
+        MONETARIO = 0
+        NUMERICO = 1
+    End Enum
+
     ''' <summary>
     ''' Empty text sets an error and clears the description but does not cancel, so focus can still
     ''' leave. Non-numeric text clears both without an error. A numeric code must match a warehouse

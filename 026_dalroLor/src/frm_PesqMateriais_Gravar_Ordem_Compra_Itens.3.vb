@@ -1,6 +1,11 @@
 Partial Public Class frm_PesqMateriais_Gravar_Ordem_Compra_Itens
     Inherits Form
 
+    Private Ds_Estoque_Filiais As DataSet
+    Private Ds_Estoque_Filiais_Total As DataSet
+    Private Ds_VlVenda_Indice_FrPagto As New DataSet
+    Private Bs_VlVenda_Indice_FrPagto As New BindingSource
+
 #Region "Variaveis de Form"
 
 #End Region

@@ -932,4 +932,6 @@ Partial Class frm_PesqMateriais_Gravar_Ordem_Compra_Itens
 
     End Sub
 
+    Private components As System.ComponentModel.IContainer
+
 End Class

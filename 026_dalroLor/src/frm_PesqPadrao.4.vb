@@ -7,6 +7,31 @@ Imports dalroLor.Funcoes
 Partial Public Class frm_PesqPadrao
     Inherits System.Windows.Forms.Form
 
+    ' Set when a caller's history lookup prefills txt_Texto, so Shown runs the search at once.
+    Private X_Pesquisa_Nome_Digitado As Boolean = False
+
+    Private Sub Carrega_Imagens()
+        Try
+            Me.Nav_Bar.ImageList = frm_Principal.img_Menus
+            Me.btn_Pesquisar.Image = frm_Principal.img_Menus.Images.Item(3)
+            Me.btn_Ajuda.Image = frm_Principal.img_Menus.Images.Item(7)
+            Me.btn_MultiSelecao.Image = frm_Principal.img_Menus.Images.Item(11)
+            Me.btn_Informacao.Image = frm_Principal.img_Menus.Images.Item(8)
+            Me.btn_Sair.Image = frm_Principal.img_Menus.Images.Item(9)
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
+        End Try
+    End Sub
+
+    Private Sub Alinha_Header()
+        Try
+            dgv_Pesquisa.Columns.Item("CD_CODIGO").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
+            dgv_Pesquisa.AutoGenerateColumns = False
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
+        End Try
+    End Sub
+
     ''' <summary>
     ''' Sets the title, grid columns and search fields for the screen identified by frm_Chamou, then
     ''' prefills and searches for some history lookups. Columns added here are appended to whatever

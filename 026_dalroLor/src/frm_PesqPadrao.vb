@@ -34,6 +34,8 @@ Partial Public Class frm_PesqPadrao
             ' own text box.
             Dim Codigo_Selecionado As String = ""
             Dim Descricao_Selecionado As String = ""
+            ' 1 when the authorised payment methods are inserted for a salesman (X_VENDEDOR).
+            Dim X_Vendedor As Integer = 0
 
             ' With no rows at all the routine returns here, before the status text changes. No
             ' event is raised and the dialog stays open.

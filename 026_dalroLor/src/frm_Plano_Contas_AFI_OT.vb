@@ -3,6 +3,11 @@ Imports System.Reflection
 Imports nMivorio.TabOrder
 
 Public Class frm_Plano_Contas_AFI_OT
+
+    ' Mode passed to SemFocus: white back colour.
+    Private Enum TipoCampo As Byte
+        NaoRequerido = 1
+    End Enum
     ''' <summary>
     ''' Holds the user's X_INCLUIR, X_EXCLUIR and X_ALTERAR rights for this form. It is filled at
     ''' load and read by almost every action.
@@ -57,7 +62,7 @@ Public Class frm_Plano_Contas_AFI_OT
                 ' Controla_Botoes modes 1 and 3 disable it and mode 4 re-enables it.
                 If btn_Editar.Enabled = False Then
                     Select Case MsgBox(Me.Text & " não salvo." & vbCr & _
-                                             "Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.DefaultButton3 + MsgBoxStyle.YesNoCancel, Application.Info.Title)
+                                             "Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.DefaultButton3 + MsgBoxStyle.YesNoCancel, My.Application.Info.Title)
                         Case MsgBoxResult.Yes
                             Gravar(0)
                         Case MsgBoxResult.No
@@ -96,7 +101,7 @@ Public Class frm_Plano_Contas_AFI_OT
                         ' Offers to save only when the edited ID already exists in the table; a
                         ' brand-new entry is left as it is.
                         If Verifica_Localizar(lbl_ID.Text, "TBL_PLANO_CONTAS_AFI_OT", "CD_ID", 0) = True Then
-                            Dim Resp As Integer = MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2 + MsgBoxStyle.YesNo, Application.Info.Title)
+                            Dim Resp As Integer = MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2 + MsgBoxStyle.YesNo, My.Application.Info.Title)
                             If Resp = MsgBoxResult.Yes Then
                                 Gravar(0)
                             Else
@@ -290,7 +295,7 @@ Public Class frm_Plano_Contas_AFI_OT
             ' An existing record is deleted only after checking that no purchase order or
             ' requisition uses its account.
             If IsNumeric(lbl_ID.Text) = True Then
-                If MsgBox("Confirma Excluir a Conta : " & txt_Conta_Contabil.Text & "?", MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2 + MsgBoxStyle.YesNo, Application.Info.Title) = vbNo Then Exit Sub
+                If MsgBox("Confirma Excluir a Conta : " & txt_Conta_Contabil.Text & "?", MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2 + MsgBoxStyle.YesNo, My.Application.Info.Title) = vbNo Then Exit Sub
                 Dim Ordem_Compra As String = ""
                 Dim Cd_Requisicao As String = ""
 
@@ -341,7 +346,7 @@ Public Class frm_Plano_Contas_AFI_OT
                     If Trim(Resultado) <> "" Then
                         If Trim(Cd_Requisicao) <> "" Then Resultado = Resultado & vbNewLine & Cd_Requisicao
                         If Trim(Ordem_Compra) <> "" Then Resultado = Resultado & vbNewLine & Ordem_Compra
-                        MsgBox(Resultado & " Não é possível realizar a exclusão!", MsgBoxStyle.Information, Application.Info.Title)
+                        MsgBox(Resultado & " Não é possível realizar a exclusão!", MsgBoxStyle.Information, My.Application.Info.Title)
                         Exit Sub
                     End If
                 End If
@@ -349,7 +354,7 @@ Public Class frm_Plano_Contas_AFI_OT
                 Deleta_Dados("TBL_PLANO_CONTAS_AFI_OT", "(CD_ID = " & Me.lbl_ID.Text & ") ")
             Else
                 ' With no saved ID, "delete" only discards the unsaved entry after confirmation.
-                Dim Resp As Integer = MsgBox("Cancelar Cadastro?", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, Application.Info.Title)
+                Dim Resp As Integer = MsgBox("Cancelar Cadastro?", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, My.Application.Info.Title)
                 If Resp = vbNo Then Exit Sub
             End If
             'Prepara Form para Novo Cadastro
@@ -384,7 +389,7 @@ Public Class frm_Plano_Contas_AFI_OT
                     CodigoConta = Busca_Campo_Tabela(MethodBase.GetCurrentMethod.Name, Me.Name, "CD_CONTA_CONTABIL", "TBL_PLANO_CONTAS_AFI_OT", "CD_EMPRESA = " & txt_Empresa.Text & " AND CD_CONTA_CONTABIL = " & txt_Conta_Contabil.Text, "", "")
                     If IsNumeric(CodigoConta) = True Then
                         If CodigoConta = txt_Conta_Contabil.Text Then
-                            MsgBox("Já existe Conta cadastrada para a Empresa " & txt_Empresa.Text & " !", MsgBoxStyle.Exclamation, Application.Info.Title)
+                            MsgBox("Já existe Conta cadastrada para a Empresa " & txt_Empresa.Text & " !", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                             Exit Sub
                         End If
                     End If
@@ -394,14 +399,14 @@ Public Class frm_Plano_Contas_AFI_OT
                     ' ID means a different row already holds the pair.
                     CodigoConta = Busca_Campo_Tabela(MethodBase.GetCurrentMethod.Name, Me.Name, "CD_ID", "TBL_PLANO_CONTAS_AFI_OT", "CD_EMPRESA = " & txt_Empresa.Text & " AND CD_CONTA_CONTABIL = " & txt_Conta_Contabil.Text, "", "")
                     If CodigoConta <> lbl_ID.Text Then
-                        MsgBox("Já existe Conta cadastrada para a Empresa " & txt_Empresa.Text & " !", MsgBoxStyle.Exclamation, Application.Info.Title)
+                        MsgBox("Já existe Conta cadastrada para a Empresa " & txt_Empresa.Text & " !", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                         Exit Sub
                     End If
 
                 End If
             End If
             If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) = True Then
-                MsgBox("Existem Campos que ainda não Foram Válidados. Favor Corrigir!", MsgBoxStyle.Exclamation, Application.Info.Title)
+                MsgBox("Existem Campos que ainda não Foram Válidados. Favor Corrigir!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                 Seta_Foco_Erro(frm_Principal.ErrorProvider, Me)
                 Exit Sub
             End If
@@ -513,7 +518,7 @@ Public Class frm_Plano_Contas_AFI_OT
                 ' entry being edited.
                 If Me.btn_Novo.Enabled = False Then Exit Sub
                 If Me.btn_Editar.Enabled = False Then
-                    Dim Resp As Integer = MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, Application.Info.Title)
+                    Dim Resp As Integer = MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title)
                     If Resp = vbYes Then
                         Gravar(0)
                     End If
@@ -757,11 +762,11 @@ Public Class frm_Plano_Contas_AFI_OT
                         If .Fields("DS_ATIVO_EXTENSO").Value <> "SIM" Then
                             MsgBox("Conta Selecionada está Desativada!" & vbCr & _
                                    "Para Reativá-lo Verifique as Configurações do Plano de Contas." & vbCr & _
-                                   "[Menu / Contabilidade / Plano de Contas].", MsgBoxStyle.Exclamation, Application.Info.Title)
+                                   "[Menu / Contabilidade / Plano de Contas].", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                             Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Contabil, "Nenhuma Conta Contábil com este Código")
                             e.Cancel = True
                         ElseIf .Fields("X_TIPO_CONTA").Value = "S" Then
-                            MsgBox("Não é Possível Selecionar Conta do Tipo Sintética!", MsgBoxStyle.Exclamation, Application.Info.Title)
+                            MsgBox("Não é Possível Selecionar Conta do Tipo Sintética!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                             Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Contabil, "Nenhuma Conta Contábil com este Código")
                             e.Cancel = True
                         Else

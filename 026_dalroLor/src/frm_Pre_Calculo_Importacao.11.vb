@@ -4,6 +4,11 @@ Imports ADODB
 Partial Public Class frm_Pre_Calculo_Importacao
     Inherits System.Windows.Forms.Form
 
+    ' Mode passed to SemFocus: 1 restores the white back colour.
+    Private Enum Tipo_Campo
+        Outros = 1
+    End Enum
+
     ''' <summary>
     ''' Every money and rate field follows the same four handlers: ComFocus with its caption on
     ''' entry, NumerosD on each key, SemFocus with Tipo_Campo.Outros on exit, and Formata_Campos on

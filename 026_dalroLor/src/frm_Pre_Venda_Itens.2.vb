@@ -7,7 +7,17 @@ Imports AutoMapper
 Partial Public Class frm_Pre_Venda_Itens
     Inherits System.Windows.Forms.Form
 
+    ' The file imports ComboBox/ListBox, whose Format event would shadow Strings.Format; this keeps Format bound to Strings.Format.
+    Private Shared Function Format(Expression As Object, Optional Style As String = "") As String
+        Return Strings.Format(Expression, Style)
+    End Function
+
     Private TbPre_VendaItens As Recordset
+    Private TbPre_Venda_Total As New Recordset
+    Private TbPermissoes As New Recordset
+    ' Screen snapshots before and after an edit, compared for the change log.
+    Private Vetor_Dados_Atual() As String = {""}
+    Private Vetor_Dados_Anterior() As String = {""}
     Private X_Produto_Promocao As Boolean
     Private Promocao As Promocao
     Private X_Valida_Estoque As Boolean

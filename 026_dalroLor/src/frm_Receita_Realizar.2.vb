@@ -3,6 +3,16 @@ Imports ADODB
 Partial Public Class frm_Receita_Realizar
     Inherits System.Windows.Forms.Form
 
+    ' Habilita_Campo modes: 1 edit, 2 read-only.
+    Private Class Free
+        Public Class Enums
+            Public Enum ModoHabilitacao As Byte
+                Habilita_Todos = 1
+                Desabilita_Todos = 2
+            End Enum
+        End Class
+    End Class
+
     ''' <summary>
     ''' Sets the form title to read-only when the current user has none of the include, delete or
     ''' alter rights for this form.

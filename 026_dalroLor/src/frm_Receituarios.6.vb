@@ -22,7 +22,7 @@ Partial Public Class frm_Receituarios
 
             TbReceituario.ActiveConnection = CnBanco
             TbReceituario.CursorLocation = CursorLocationEnum.adUseClient
-            _repositorio = New RepositorioBase()
+            _repositorio = New Mivorio.Empresarial.Repositorio.RepositorioBase()
             If frm_Chamou = "" Then frm_Chamou = frm_Nome
             frm_Chamou_Receituario = frm_Chamou
             frm_Chamou = ""

@@ -1,6 +1,8 @@
 Partial Public Class frm_Rel_Cadastros
     Inherits System.Windows.Forms.Form
 
+    Private Const Vazio As String = ""
+
 #Region "Filial"
     Private Sub ed_Filial_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles ed_Filial.KeyPress
         ' The key press is never cancelled. The typed character is replaced by the character whose

@@ -3,6 +3,11 @@ Imports ADODB
 Partial Public Class frm_Rel_Faturamento
     Inherits Form
 
+    ' Mode passed to ComFocus/SemFocus: lookup hint / white back colour.
+    Private Enum eTipoFocusNumerico As Byte
+        Inteiro = 1
+    End Enum
+
     Private Sub txt_Classificacao_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Classificacao.KeyDown
 
         Try

@@ -256,7 +256,7 @@ Partial Public Class frm_Requisicao
 
             X_Alterou_Valores = False
 
-            Repositorio = New RepositorioBase()
+            Repositorio = New Mivorio.Empresarial.Repositorio.RepositorioBase()
 
             ' Runs last, after every setting above has been read. Any exception earlier in Load
             ' jumps to the Catch and this call never happens.

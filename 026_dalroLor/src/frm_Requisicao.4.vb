@@ -4,6 +4,18 @@ Imports System.Text
 Partial Public Class frm_Requisicao
     Inherits System.Windows.Forms.Form
 
+    ' Habilita_Campo modes: 1 edit, 2 read-only.
+    Private Class Enums
+        Public Enum ModoHabilita As Byte
+            Habilita = 1
+            Desabilita = 2
+        End Enum
+        ' Novo command 2: reset after delete/discard.
+        Public Enum TipoNovo As Byte
+            Cancela = 2
+        End Enum
+    End Class
+
     Private Sub Controla_Botoes(ByVal Comando As Byte)
         Try
 

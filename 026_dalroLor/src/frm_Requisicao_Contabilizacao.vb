@@ -8,6 +8,11 @@ Imports Mivorio.Empresarial.BD
 ''' </summary>
 Public Class frm_Requisicao_Contabilizacao
 
+    ' Commands of Busca_DataHora_Servidor: 1 date, 3 time, 4 date and time.
+    Private Enum Datas As Byte
+        Hora = 4
+    End Enum
+
     Dim TbRequisicao_Contabilizacao As New ADODB.Recordset
     Dim TbRequisicao_Total As New ADODB.Recordset
     Dim TbPermissoes As New ADODB.Recordset

@@ -9,6 +9,15 @@ Imports dalroLor.Variaveis
 Partial Public Class frm_Requisicao_Servicos
     Inherits System.Windows.Forms.Form
 
+    ' Commands of Novo/Gravar/Controla_Botoes: 0 new (button), 1 empty form, 2 after delete, 3 edit, 4 record shown.
+    Private Enum Tipo_Operacao As Byte
+        Adicionando = 0
+        Cancelando = 1
+        Excluindo = 2
+        Alterando = 3
+        Finalizando = 4
+    End Enum
+
 #Region "Botoes da Toolbar"
     Private Sub Alterar()
         Try

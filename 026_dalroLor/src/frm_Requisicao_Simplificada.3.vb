@@ -9,6 +9,12 @@ Imports System.Configuration.ConfigurationManager
 Partial Public Class frm_Requisicao_Simplificada
     Inherits System.Windows.Forms.Form
 
+    ' Habilita_Campo modes: 1 edit, 2 read-only.
+    Private Enum TIPO_DADO As Byte
+        HABILITADO = 1
+        SOMENTE_LEITURA = 2
+    End Enum
+
 #Region "Métodos Privados e Funções"
 
     Private Function Get_Permissao_User_OLD() As Byte

@@ -11,6 +11,11 @@ Imports Mivorio.Empresarial.Utilitarios
 Partial Public Class frm_Requisicao_Simplificada
     Inherits System.Windows.Forms.Form
 
+    ' Commands of Busca_DataHora_Servidor: 1 date, 3 time, 4 date and time.
+    Private Enum eBuscaDataHora As Byte
+        HoraDataCompleta = 4
+    End Enum
+
 
     Private Sub Carrega_Configuracoes_Filial()
 

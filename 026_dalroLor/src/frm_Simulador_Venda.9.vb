@@ -338,7 +338,7 @@ Partial Public Class frm_Simulador_Venda
         Catch ex As Exception
             ' The method name is appended so the message shows which handler failed. Steps after
             ' the failing one in the Try do not run.
-            Call nMivorio.Rotinas.Global.Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+            Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
 
@@ -347,17 +347,17 @@ Partial Public Class frm_Simulador_Venda
     Private Sub txt_PrIcms_Credito_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_PrIcms_Credito.GotFocus
         ' The last argument is 0 here and SemFocus below gets 1; the percentage and value boxes on
         ' this form use the same pair.
-        Call nMivorio.Rotinas.Global.Procedures.ComFocus(Me, txt_PrIcms_Credito, "Percentual de Icms Crédito.", 0)
+        Call Procedures.ComFocus(Me, txt_PrIcms_Credito, "Percentual de Icms Crédito.", 0)
     End Sub
 
     Private Sub txt_PrIcms_Credito_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_PrIcms_Credito.KeyPress
         ' NumerosD receives the key code and the current text of the active control, which is this
         ' box while it has focus. The box keeps Chr of the returned value.
-        e.KeyChar = Chr(nMivorio.Rotinas.Global.Funcoes.NumerosD(Asc(e.KeyChar), Me.ActiveControl.Text))
+        e.KeyChar = Chr(Funcoes.NumerosD(Asc(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
     Private Sub txt_PrIcms_Credito_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_PrIcms_Credito.LostFocus
-        Call nMivorio.Rotinas.Global.Procedures.SemFocus(Me, txt_PrIcms_Credito, 1)
+        Call Procedures.SemFocus(Me, txt_PrIcms_Credito, 1)
     End Sub
 
     ''' <summary>
@@ -375,7 +375,7 @@ Partial Public Class frm_Simulador_Venda
             Call Formata_Campos(True)
 
         Catch ex As Exception
-            Call nMivorio.Rotinas.Global.Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+            Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
 
@@ -384,15 +384,15 @@ Partial Public Class frm_Simulador_Venda
 #Region "Cofins Credito"
 
     Private Sub txt_PrCofins_Credito_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_PrCofins_Credito.GotFocus
-        Call nMivorio.Rotinas.Global.Procedures.ComFocus(Me, txt_PrCofins_Credito, "Percentual do Cofins Crédito.", 0)
+        Call Procedures.ComFocus(Me, txt_PrCofins_Credito, "Percentual do Cofins Crédito.", 0)
     End Sub
 
     Private Sub txt_PrCofins_Credito_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_PrCofins_Credito.KeyPress
-        e.KeyChar = Chr(nMivorio.Rotinas.Global.Funcoes.NumerosD(Asc(e.KeyChar), Me.ActiveControl.Text))
+        e.KeyChar = Chr(Funcoes.NumerosD(Asc(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
     Private Sub txt_PrCofins_Credito_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_PrCofins_Credito.LostFocus
-        Call nMivorio.Rotinas.Global.Procedures.SemFocus(Me, txt_PrCofins_Credito, 1)
+        Call Procedures.SemFocus(Me, txt_PrCofins_Credito, 1)
     End Sub
 
     Private Sub txt_PrCofins_Credito_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_PrCofins_Credito.Validating
@@ -404,7 +404,7 @@ Partial Public Class frm_Simulador_Venda
             Call Formata_Campos(True)
 
         Catch ex As Exception
-            Call nMivorio.Rotinas.Global.Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+            Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
 
@@ -413,15 +413,15 @@ Partial Public Class frm_Simulador_Venda
 #Region "Pis Credito"
 
     Private Sub txt_PrPis_Credito_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_PrPis_Credito.GotFocus
-        Call nMivorio.Rotinas.Global.Procedures.ComFocus(Me, txt_PrPis_Credito, "Percentual de Pis Crédito.", 0)
+        Call Procedures.ComFocus(Me, txt_PrPis_Credito, "Percentual de Pis Crédito.", 0)
     End Sub
 
     Private Sub txt_PrPis_Credito_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_PrPis_Credito.KeyPress
-        e.KeyChar = Chr(nMivorio.Rotinas.Global.Funcoes.NumerosD(Asc(e.KeyChar), Me.ActiveControl.Text))
+        e.KeyChar = Chr(Funcoes.NumerosD(Asc(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
     Private Sub txt_PrPis_Credito_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_PrPis_Credito.LostFocus
-        Call nMivorio.Rotinas.Global.Procedures.SemFocus(Me, txt_PrPis_Credito, 1)
+        Call Procedures.SemFocus(Me, txt_PrPis_Credito, 1)
     End Sub
 
     Private Sub txt_PrPis_Credito_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_PrPis_Credito.Validating
@@ -433,7 +433,7 @@ Partial Public Class frm_Simulador_Venda
             Call Formata_Campos(True)
 
         Catch ex As Exception
-            Call nMivorio.Rotinas.Global.Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+            Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
 
@@ -442,15 +442,15 @@ Partial Public Class frm_Simulador_Venda
 
 #Region "PrMargem_ST"
     Private Sub ed_PrMargem_ST_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_PrMargem_ST.GotFocus
-        Call nMivorio.Rotinas.Global.Procedures.ComFocus(Me, txt_PrMargem_ST, "Percentual Margem Situação Tributária.", 0)
+        Call Procedures.ComFocus(Me, txt_PrMargem_ST, "Percentual Margem Situação Tributária.", 0)
     End Sub
 
     Private Sub ed_PrMargem_ST_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_PrMargem_ST.KeyPress
-        e.KeyChar = Chr(nMivorio.Rotinas.Global.Funcoes.NumerosD(Asc(e.KeyChar), Me.ActiveControl.Text))
+        e.KeyChar = Chr(Funcoes.NumerosD(Asc(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
     Private Sub ed_PrMargem_ST_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_PrMargem_ST.LostFocus
-        Call nMivorio.Rotinas.Global.Procedures.SemFocus(Me, txt_PrMargem_ST, 1)
+        Call Procedures.SemFocus(Me, txt_PrMargem_ST, 1)
     End Sub
 
     Private Sub ed_PrMargem_ST_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_PrMargem_ST.Validating
@@ -463,25 +463,25 @@ Partial Public Class frm_Simulador_Venda
             Call Formata_Campos(True)
 
         Catch ex As Exception
-            Call nMivorio.Rotinas.Global.Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+            Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
 #End Region
 
 
     Private Sub txt_PrReducao_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_PrReducao.GotFocus
-        Call nMivorio.Rotinas.Global.Procedures.ComFocus(Me, txt_PrReducao, "Percentual de Redução da Base de Calculo do ICMS.", 0)
+        Call Procedures.ComFocus(Me, txt_PrReducao, "Percentual de Redução da Base de Calculo do ICMS.", 0)
     End Sub
 
     Private Sub txt_PrReducao_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_PrReducao.KeyPress
-        e.KeyChar = Chr(nMivorio.Rotinas.Global.Funcoes.NumerosD(Asc(e.KeyChar), Me.ActiveControl.Text))
+        e.KeyChar = Chr(Funcoes.NumerosD(Asc(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
     Private Sub txt_PrReducao_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_PrReducao.LostFocus
         Try
-            Call nMivorio.Rotinas.Global.Procedures.SemFocus(Me, txt_PrReducao, 1)
+            Call Procedures.SemFocus(Me, txt_PrReducao, 1)
         Catch ex As Exception
-            Call nMivorio.Rotinas.Global.Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+            Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
 
@@ -494,20 +494,20 @@ Partial Public Class frm_Simulador_Venda
             Call Formata_Campos(True)
 
         Catch ex As Exception
-            Call nMivorio.Rotinas.Global.Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+            Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
 
     Private Sub txt_PrReducaoST_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_PrReducaoST.GotFocus
-        Call nMivorio.Rotinas.Global.Procedures.ComFocus(Me, txt_PrReducaoST, "Percentual de Redução da Base de Calculo do ICMS ST.", 0)
+        Call Procedures.ComFocus(Me, txt_PrReducaoST, "Percentual de Redução da Base de Calculo do ICMS ST.", 0)
     End Sub
 
     Private Sub txt_PrReducaoST_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_PrReducaoST.KeyPress
-        e.KeyChar = Chr(nMivorio.Rotinas.Global.Funcoes.NumerosD(Asc(e.KeyChar), Me.ActiveControl.Text))
+        e.KeyChar = Chr(Funcoes.NumerosD(Asc(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
     Private Sub txt_PrReducaoST_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_PrReducaoST.LostFocus
-        Call nMivorio.Rotinas.Global.Procedures.SemFocus(Me, txt_PrReducaoST, 1)
+        Call Procedures.SemFocus(Me, txt_PrReducaoST, 1)
     End Sub
 
     Private Sub txt_PrReducaoST_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_PrReducaoST.Validating
@@ -519,20 +519,20 @@ Partial Public Class frm_Simulador_Venda
             Call Formata_Campos(True)
 
         Catch ex As Exception
-            Call nMivorio.Rotinas.Global.Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+            Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
 
     Private Sub txt_PrOutrosCreditos_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_PrOutrosCreditos.GotFocus
-        Call nMivorio.Rotinas.Global.Procedures.ComFocus(Me, txt_PrOutrosCreditos, "Percentual de Outros Créditos.", 0)
+        Call Procedures.ComFocus(Me, txt_PrOutrosCreditos, "Percentual de Outros Créditos.", 0)
     End Sub
 
     Private Sub txt_PrOutrosCreditos_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_PrOutrosCreditos.KeyPress
-        e.KeyChar = Chr(nMivorio.Rotinas.Global.Funcoes.NumerosD(Asc(e.KeyChar), Me.ActiveControl.Text))
+        e.KeyChar = Chr(Funcoes.NumerosD(Asc(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
     Private Sub txt_PrOutrosCreditos_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_PrOutrosCreditos.LostFocus
-        Call nMivorio.Rotinas.Global.Procedures.SemFocus(Me, txt_PrOutrosCreditos, 1)
+        Call Procedures.SemFocus(Me, txt_PrOutrosCreditos, 1)
     End Sub
 
     Private Sub txt_PrOutrosCreditos_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_PrOutrosCreditos.Validating
@@ -544,13 +544,13 @@ Partial Public Class frm_Simulador_Venda
             Call Formata_Campos(True)
 
         Catch ex As Exception
-            Call nMivorio.Rotinas.Global.Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+            Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
 
     Private Sub btn_Regra_Simulador_Venda_Click(sender As Object, e As EventArgs) Handles btn_Regra_Simulador_Venda.Click
 
-        Call nMivorio.Rotinas.Global.Procedures.Centra_Detalhamento(frm_Simulador_Venda_Regra, 3)
+        Call Procedures.Centra_Detalhamento(frm_Simulador_Venda_Regra, 3)
         ' The flag is cleared after the rule screen call and before Formata_Campos, so the
         ' recalculation runs with _regraCarregada False.
         _regraCarregada = False
@@ -586,7 +586,7 @@ Partial Public Class frm_Simulador_Venda
             Call Procedures.Centra_Pesquisa(frm_PesqTabela_Preco, "frm_PesqTabela_Preco", False, False)
 
         Catch ex As Exception
-            Call nMivorio.Rotinas.Global.Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+            Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
 
     End Sub
@@ -734,7 +734,7 @@ Partial Public Class frm_Simulador_Venda
             Call Formata_Campos(True)
 
         Catch ex As Exception
-            Call nMivorio.Rotinas.Global.Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+            Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
 
     End Sub

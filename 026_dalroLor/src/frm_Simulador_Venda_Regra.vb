@@ -5,6 +5,11 @@ Imports ADODB
 ''' and CD_FILIAL; otherwise the form stays in new-record mode.
 ''' </summary>
 Public Class frm_Simulador_Venda_Regra
+
+    ' Commands of Busca_DataHora_Servidor: 1 date, 3 time, 4 date and time.
+    Private Enum TipoData As Byte
+        DataHoraCompleto = 4
+    End Enum
     Private TbPermissoes As New Recordset
     Private TbRegraSimulador As New Recordset
 

@@ -113,7 +113,7 @@ Public Class frm_Tabela_Precos_Exclusao_Multipla
             End If
 
             If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) = True Then
-                MsgBox("Existem Campos que ainda não Foram Válidados. Favor Corrigir!", 48 + 0, Application.Info.Title)
+                MsgBox("Existem Campos que ainda não Foram Válidados. Favor Corrigir!", 48 + 0, My.Application.Info.Title)
                 Seta_Foco_Erro(frm_Principal.ErrorProvider, Me)
                 Exit Sub
             End If
@@ -203,7 +203,7 @@ Public Class frm_Tabela_Precos_Exclusao_Multipla
             dgv_Pesquisa.DataSource = Bs_Pesquisa
 
             If (dgv_Pesquisa.RowCount = 0) Then
-                MsgBox("Nenhum Registro Localizado." & vbCr & "Verifique seus Critérios de Pesquisa.", vbOKOnly + vbInformation, Application.Info.Title)
+                MsgBox("Nenhum Registro Localizado." & vbCr & "Verifique seus Critérios de Pesquisa.", vbOKOnly + vbInformation, My.Application.Info.Title)
             Else
                 dgv_Pesquisa.Focus()
 
@@ -237,9 +237,9 @@ Public Class frm_Tabela_Precos_Exclusao_Multipla
 
             Formata_Campos()
 
-            MsgBox("ATENÇÃO... ESTÁ OPERAÇÃO NÃO PODERÁ SER DESFEITA!" & vbCrLf & "NÃO SERÁ POSSÍVEL RECUPERAR OS DADOS EXCLUÍDOS/REMOVIDOS.", vbOKOnly + vbExclamation, Application.Info.Title)
+            MsgBox("ATENÇÃO... ESTÁ OPERAÇÃO NÃO PODERÁ SER DESFEITA!" & vbCrLf & "NÃO SERÁ POSSÍVEL RECUPERAR OS DADOS EXCLUÍDOS/REMOVIDOS.", vbOKOnly + vbExclamation, My.Application.Info.Title)
 
-            If MsgBox("CONFIRMA EXCLUIR/REMOVER OS PRODUTOS DA TABELA DE PREÇO ATUAL?", vbYesNo + vbQuestion + vbDefaultButton2, Application.Info.Title) = MsgBoxResult.No Then Exit Sub
+            If MsgBox("CONFIRMA EXCLUIR/REMOVER OS PRODUTOS DA TABELA DE PREÇO ATUAL?", vbYesNo + vbQuestion + vbDefaultButton2, My.Application.Info.Title) = MsgBoxResult.No Then Exit Sub
 
             Loading_Inicia(False)
 
@@ -274,7 +274,7 @@ Public Class frm_Tabela_Precos_Exclusao_Multipla
 
             frm_Principal.st_Status.Text = "Pronto."
 
-            MsgBox("Tabela de Preço Atualizada com Sucesso!", vbOKOnly + vbInformation, Application.Info.Title)
+            MsgBox("Tabela de Preço Atualizada com Sucesso!", vbOKOnly + vbInformation, My.Application.Info.Title)
 
 
         Catch ex As Exception

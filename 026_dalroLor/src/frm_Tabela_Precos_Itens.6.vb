@@ -367,7 +367,7 @@ Partial Public Class frm_Tabela_Precos_Itens
 
             ' Starts the form in new-record mode once permissions, connections and branch settings
             ' are ready.
-            Novo()
+            Novo(0)
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try

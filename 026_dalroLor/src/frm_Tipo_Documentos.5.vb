@@ -7,6 +7,9 @@ Imports ADODB
 Partial Public Class frm_Tipo_Documentos
     Inherits System.Windows.Forms.Form
 
+    ' Mode passed to ComFocus/SemFocus: lookup hint / white back colour.
+    Private Const p_Mivorio As Byte = 1
+
 #Region "Variáveis"
 
 #End Region

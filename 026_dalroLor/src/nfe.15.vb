@@ -1,7 +1,6 @@
 Imports Microsoft.VisualBasic.Strings
 Imports System.Xml
 Imports System.IO
-Imports System.IO.File
 Imports System.Security
 Imports System.Xml.Serialization
 Imports System.Xml.Linq
@@ -27,17 +26,17 @@ Partial Public Class nfe
     Try
       Try
         If Not (Nr_Tela_NFe = 8 Or Nr_Tela_NFe = 9) Then
-          If Exists(My.Application.Info.DirectoryPath & "\NFe\Destinadas\" & "Retorno_WS_" & Codigo_Usuario & ".xml") Then
+          If File.Exists(My.Application.Info.DirectoryPath & "\NFe\Destinadas\" & "Retorno_WS_" & Codigo_Usuario & ".xml") Then
             File.Delete(My.Application.Info.DirectoryPath & "\NFe\Destinadas\" & "Retorno_WS_" & Codigo_Usuario & ".xml")
           End If
-          If Exists(My.Application.Info.DirectoryPath & "\NFe\" & "Retorno_WS_" & Codigo_Usuario & ".xml") Then
+          If File.Exists(My.Application.Info.DirectoryPath & "\NFe\" & "Retorno_WS_" & Codigo_Usuario & ".xml") Then
             File.Delete(My.Application.Info.DirectoryPath & "\NFe\" & "Retorno_WS_" & Codigo_Usuario & ".xml")
           End If
         Else
-          If Exists(My.Application.Info.DirectoryPath & "\NFCom\Destinadas\" & "Retorno_WS_" & Codigo_Usuario & ".xml") Then
+          If File.Exists(My.Application.Info.DirectoryPath & "\NFCom\Destinadas\" & "Retorno_WS_" & Codigo_Usuario & ".xml") Then
             File.Delete(My.Application.Info.DirectoryPath & "\NFCom\Destinadas\" & "Retorno_WS_" & Codigo_Usuario & ".xml")
           End If
-          If Exists(My.Application.Info.DirectoryPath & "\NFCom\" & "Retorno_WS_" & Codigo_Usuario & ".xml") Then
+          If File.Exists(My.Application.Info.DirectoryPath & "\NFCom\" & "Retorno_WS_" & Codigo_Usuario & ".xml") Then
             File.Delete(My.Application.Info.DirectoryPath & "\NFCom\" & "Retorno_WS_" & Codigo_Usuario & ".xml")
           End If
         End If

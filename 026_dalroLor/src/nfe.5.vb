@@ -17,7 +17,7 @@ Partial Public Class nfe
                 strArquivoXML = System.IO.File.CreateText(RetornarCaminhoDoArquivo(Ds_WebService, Nr_Tela_NFe))
             End If
 
-            If dalroLor.FormatacaoTexto.UF_N(frm_Principal.st_UF.Text) = 99 Then
+            If UF_N(frm_Principal.st_UF.Text) = 99 Then
                 strArquivoXML.Write(Ds_Resposta_WS)
             Else
                 strArquivoXML.Write("<" & Ds_WebService & ">")

@@ -29,6 +29,27 @@ Partial Public Class boleto
         Return Get_Ocorrencia_Cadastrada(133, Nr_Posicao)
     End Function
 
+    Public Function GetOcorrenciaBancoNordeste(ByVal Nr_Posicao As String) As String
+        Return Get_Ocorrencia_Cadastrada(4, Nr_Posicao)
+    End Function
+
+    ' No motive texts are kept for these banks: the motive code of the return line stands for itself.
+    Public Function Get_Motivo_Ocorrencia_AutBank(ByVal Cd_Ocorrencia As String, ByVal Cd_Motivo As String) As String
+        Return Trim(Cd_Motivo)
+    End Function
+
+    Public Function Get_Motivo_Ocorrencia_Daycoval(ByVal Cd_Ocorrencia As String, ByVal Cd_Motivo As String) As String
+        Return Trim(Cd_Motivo)
+    End Function
+
+    Public Function Get_Motivo_Ocorrencia_Viacred(ByVal Nr_Posicao As String, ByVal Comando As String) As String
+        Return Trim(Nr_Posicao)
+    End Function
+
+    Public Function Get_Motivo_Ocorrencia_Cecred(ByVal Nr_Posicao As Long, ByVal Comando As String) As String
+        Return Format(Nr_Posicao, "00")
+    End Function
+
     ''' <summary>
     ''' "code - text" as the other banks' tables give it; "" for a code not registered.
     ''' </summary>

@@ -12,5 +12,11 @@ namespace Mivorio.Empresarial.Utilitarios
             var descricao = campo == null ? null : (DescriptionAttribute)Attribute.GetCustomAttribute(campo, typeof(DescriptionAttribute));
             return descricao?.Description ?? valor.ToString();
         }
+
+        /// <summary>True when the code is a value of the enumeration T.</summary>
+        public static bool ExisteNoEnum<T>(this int valor) where T : struct
+        {
+            return Enum.IsDefined(typeof(T), Enum.ToObject(typeof(T), valor));
+        }
     }
 }

@@ -5,7 +5,7 @@ using System.Threading.Tasks;
 using LinqToDB;
 using Mivorio.Empresarial.BD;
 using Mivorio.Empresarial.BD.Tabelas;
-using Mivorio.Empresarial.Entities.Configuracoes.Nfse;
+using Mivorio.Empresarial.Entities.Configuracoes;
 using Mivorio.Empresarial.Entities.Faturamento.Enumeradores;
 using Mivorio.Empresarial.Negocios.Integracoes.TalsaRo;
 using Mivorio.Empresarial.TalsaRo;

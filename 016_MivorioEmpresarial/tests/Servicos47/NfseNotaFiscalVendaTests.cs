@@ -4,7 +4,7 @@ using Mivorio.Empresarial.BD;
 using Mivorio.Empresarial.BD.Tabelas;
 using Mivorio.Empresarial.BD.Tabelas.Estoque.TabelaPreco;
 using Mivorio.Empresarial.DBO;
-using Mivorio.Empresarial.Entities.Configuracoes.Nfse;
+using Mivorio.Empresarial.Entities.Configuracoes;
 using Mivorio.Empresarial.Negocios.Estoque;
 using Mivorio.Empresarial.Negocios.Faturamento;
 using Mivorio.Empresarial.Negocios.Faturamento.NotaVenda;

@@ -8,6 +8,8 @@ Namespace _Importar_NFe
         Public _dVenc As String
         Public _vDup As String
         Public _nChave As String
+        ''' <summary> The invoice this installment belongs to. </summary>
+        Public Property NotaPai As nNFe
 
 
         Public Property nChave() As String

@@ -16,7 +16,21 @@ Namespace _Importar_NFe
         Public Property tpNF As String
         Public Property indPag As String
         Public Property vTotal As String
-        Public Property xmlNFe As String
+        Public Property xmlNFe As System.Xml.Linq.XElement
         Public Property xImportado As String
+        ' Document data the import writes to the temporary tables.
+        Public Property cNF As String
+        Public Property serie As String
+        Public Property dSaiEnt As String
+        Public Property modFrete As String
+        Public Property infAdic As String
+        Public Property Emitente As New nEmitente
+        Public Property Destinatario As New nEmitente
+        Public Property Transportador As New nTransportador
+        Public Property Total As New nTotal
+        Public Property Duplicata_Lista As New List(Of nDuplicata)
+        ' Entity codes found or registered for the emitter and the recipient.
+        Public Property cFornecedor As String
+        Public Property cCliente As String
     End Class
 End Namespace

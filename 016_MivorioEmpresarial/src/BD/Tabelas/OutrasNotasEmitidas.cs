@@ -8,7 +8,7 @@ namespace Mivorio.Empresarial.BD.Tabelas
     [Table("TBL_NOTAS_EMITIDAS")]
     public partial class OutrasNotasEmitidas : Ifiltros
     {
-        [Column("CD_LANCAMENTO"), PrimaryKey]
+        [Column("CD_NOTA"), PrimaryKey]
         public int Codigo { get; set; }
 
         [Column("CD_EMPRESA")]

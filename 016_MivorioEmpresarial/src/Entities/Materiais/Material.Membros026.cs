@@ -7,5 +7,17 @@ namespace Mivorio.Empresarial.Entities.Materiais
     {
         [Column("AL_IPI")]
         public decimal? AliquotaIpi { get; set; }
+
+        /// <summary>The description printed on invoices.</summary>
+        [Column("DS_MATERIAL_NF")]
+        public string DescricaoNf { get; set; }
+
+        /// <summary>True for a service (X_SERVICO).</summary>
+        [Column("X_SERVICO")]
+        public bool Servico { get; set; }
+
+        /// <summary>The expense account an incoming note's item posts to, when the material has one.</summary>
+        [Column("CD_CONTA_CONTABIL_DESPESA")]
+        public int? CodigoContaContabilDespesa { get; set; }
     }
 }

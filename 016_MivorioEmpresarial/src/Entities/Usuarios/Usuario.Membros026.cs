@@ -27,5 +27,33 @@ namespace Mivorio.Empresarial.Entities.Usuarios
 
         [Column("X_PERMITE_VISUALIZAR_LANCAMENTOS_OUTROS_USUARIOS")]
         public bool VisualizarLancamentosFinanceirosOutrosUsuarios { get; set; }
+
+        [Column("X_CONTROLA_IMPRESSAO_REQUISICAO")]
+        public bool xControlaImpressaoRequisicao { get; set; }
+
+        [Column("X_CONTROLA_REIMPRESSAO_REQUISICAO")]
+        public bool xControlaReimpressaoRequisicao { get; set; }
+
+        /// <summary>The user may finalize a purchase (incoming note).</summary>
+        [Column("X_FINALIZAR_COMPRA")]
+        public bool FinalizarCompra { get; set; }
+
+        /// <summary>The user has seen the NFS-e transmission options notice, shown once.</summary>
+        [Column("X_AVISO_NFSE")]
+        public bool AvisoNfse { get; set; }
+
+        /// <summary>The bank/cash account a cash supply (opening the till) is taken from, with its description.</summary>
+        [Column("CD_CONTA_CORRENTE_SUPRIMENTO")]
+        public int? ContaSuprimento { get; set; }
+
+        [NotColumn]
+        public string ContaSuprimentoDescricao { get; set; }
+
+        /// <summary>The history code of a cash supply's transfer, with its description.</summary>
+        [Column("CD_HISTORICO_SUPRIMENTO")]
+        public int? CodigoHistoricoSuprimento { get; set; }
+
+        [NotColumn]
+        public string HistoricoSuprimento { get; set; }
     }
 }

@@ -30,5 +30,36 @@ namespace Mivorio.Empresarial.Negocios.Faturamento
                 new DataParameter("lancamento", codigoLancamento), new DataParameter("empresa", codigoEmpresa),
                 new DataParameter("filial", codigoFilial));
         }
+
+        /// <summary>The taxes of every product item of the invoice (SP_CALCULA_IMPOSTOS_NOTAS_FATURAMENTO).</summary>
+        public void RecalcularImpostos(int codigoLancamento)
+        {
+            ImpostosDocumento.NotaFaturamento(_contexto).CalcularDocumento(codigoLancamento);
+        }
+
+        /// <summary>The taxes of the invoice's product item.</summary>
+        public void CalcularImpostosItem(int codigoLancamento, int codigoItem)
+        {
+            ImpostosDocumento.NotaFaturamento(_contexto).CalcularItem(codigoLancamento, codigoItem);
+        }
+
+        /// <summary>The taxes of the invoice's service item (SP_CALCULA_IMPOSTOS_NOTAS_FATURAMENTO_SERVICOS).</summary>
+        public void RecalcularRegraServico(int codigoLancamento, int codigoItem)
+        {
+            ImpostosDocumento.NotaFaturamentoServicos(_contexto).CalcularItem(codigoLancamento, codigoItem);
+        }
+
+        /// <summary>The IRRF and CSLL of each product item of the invoice, at its nature's rates.</summary>
+        public void CalcularIRRFeCSLL(int codigoLancamento)
+        {
+            RetencaoItens.CalcularIrrf(_contexto, "TBL_NOTAS_FATURAMENTO_ITENS", "CD_LANCAMENTO", codigoLancamento);
+            RetencaoItens.CalcularCsll(_contexto, "TBL_NOTAS_FATURAMENTO_ITENS", "CD_LANCAMENTO", codigoLancamento);
+        }
+
+        /// <summary>Spreads the withheld taxes of an invoice generated from another document over it (SP_RATEIO_IMPOSTO_RETIDO_NOTAS_FATURAMENTO).</summary>
+        public void CalcularRetencoesNotaFiscalGerada(int codigoLancamento)
+        {
+            _contexto.Executar("EXEC SP_RATEIO_IMPOSTO_RETIDO_NOTAS_FATURAMENTO @lancamento", new DataParameter("lancamento", codigoLancamento));
+        }
     }
 }

@@ -88,73 +88,16 @@ namespace Mivorio.Empresarial.Negocios.Faturamento
                             .Where(x => x.CodigoPedido == codigoPedido && x.CodigoItemPedido == codigoItem && x.CodigoMaterial == codigoMaterial).Delete();
         }
 
-        /// <summary>
-        /// The quantity discount of the material's subgroup: when the system uses quantity discounts
-        /// (TBL_CONFIGURACOES_PADRAO_SISTEMA.X_UTILIZAR_DESCONTO_QUANTIDADE) and the subgroup has ranges, the order's
-        /// items of that subgroup take the percentage of the range their summed quantity falls in (none when it
-        /// falls in none): PC_DESCONTO, and VL_DESCONTO as that share of quantity times unit price.
-        /// </summary>
+        /// <summary>The quantity discount of the material's subgroup on the order's items (DescontoQuantidadeSubGrupo).</summary>
         public void ValidarDescontoQuantidadeSubGrupo(int codigoPedido, int codigoMaterial)
         {
-            if (!UsaDescontoQuantidade())
-                return;
-            var subgrupo = _contexto.Consultar<int?>("SELECT CD_SUBGRUPO FROM TBL_MATERIAIS WHERE CD_MATERIAL = @material",
-                new DataParameter("material", codigoMaterial)).FirstOrDefault();
-            if (subgrupo.HasValue)
-                AplicarDescontoSubGrupo(codigoPedido, subgrupo.Value);
+            new DescontoQuantidadeSubGrupo(_contexto, "TBL_PEDIDOS_ITENS", "CD_PEDIDO", "PC_DESCONTO").Validar(codigoPedido, codigoMaterial);
         }
 
         /// <summary>Redoes the quantity discount of every subgroup of the order's items.</summary>
         public void RecalcularDescontoQuantidadeSubGrupoItensNota(int codigoPedido)
         {
-            if (!UsaDescontoQuantidade())
-                return;
-            var subgrupos = _contexto.Consultar<int>(
-                "SELECT DISTINCT M.CD_SUBGRUPO FROM TBL_PEDIDOS_ITENS I INNER JOIN TBL_MATERIAIS M ON M.CD_MATERIAL = I.CD_MATERIAL " +
-                "WHERE I.CD_PEDIDO = @pedido AND M.CD_SUBGRUPO IS NOT NULL", new DataParameter("pedido", codigoPedido));
-            foreach (var subgrupo in subgrupos)
-                AplicarDescontoSubGrupo(codigoPedido, subgrupo);
-        }
-
-        private bool UsaDescontoQuantidade()
-        {
-            return _contexto.Consultar<bool?>("SELECT X_UTILIZAR_DESCONTO_QUANTIDADE FROM TBL_CONFIGURACOES_PADRAO_SISTEMA").FirstOrDefault() ?? false;
-        }
-
-        private void AplicarDescontoSubGrupo(int codigoPedido, int codigoSubgrupo)
-        {
-            var faixas = _contexto.Consultar<FaixaDesconto>(
-                "SELECT NR_QUANTIDADE AS Inicial, NR_QUANTIDADE_FINAL AS Final, PR_DESCONTO AS Percentual FROM TBL_MATERIAIS_SUBGRUPO_DESCONTO_QUANTIDADE WHERE CD_SUBGRUPO = @subgrupo",
-                new DataParameter("subgrupo", codigoSubgrupo));
-            if (faixas.Count == 0)
-                return;
-
-            var itens = _contexto.Consultar<ItemDesconto>(
-                "SELECT I.CD_ITEM AS Item, I.NR_QUANTIDADE AS Quantidade, I.VL_UNITARIO AS ValorUnitario FROM TBL_PEDIDOS_ITENS I " +
-                "INNER JOIN TBL_MATERIAIS M ON M.CD_MATERIAL = I.CD_MATERIAL WHERE I.CD_PEDIDO = @pedido AND M.CD_SUBGRUPO = @subgrupo",
-                new DataParameter("pedido", codigoPedido), new DataParameter("subgrupo", codigoSubgrupo));
-            var total = itens.Sum(x => x.Quantidade);
-            var percentual = faixas.Where(x => x.Inicial <= total && total <= x.Final).Select(x => x.Percentual).DefaultIfEmpty(0m).Max();
-
-            foreach (var item in itens)
-                _contexto.Executar("UPDATE TBL_PEDIDOS_ITENS SET PC_DESCONTO = @percentual, VL_DESCONTO = @desconto WHERE CD_PEDIDO = @pedido AND CD_ITEM = @item",
-                    new DataParameter("percentual", percentual),
-                    new DataParameter("desconto", Math.Round(item.Quantidade * item.ValorUnitario * percentual / 100m, 2, MidpointRounding.AwayFromZero)),
-                    new DataParameter("pedido", codigoPedido), new DataParameter("item", item.Item));
-        }
-
-        private class FaixaDesconto
-        {
-            public decimal Inicial { get; set; }
-            public decimal Final { get; set; }
-            public decimal Percentual { get; set; }
-        }
-
-        private class ItemDesconto
-        {
-            public int Item { get; set; }
-            public decimal Quantidade { get; set; }
-            public decimal ValorUnitario { get; set; }
+            new DescontoQuantidadeSubGrupo(_contexto, "TBL_PEDIDOS_ITENS", "CD_PEDIDO", "PC_DESCONTO").Recalcular(codigoPedido);
         }
     }
 }

@@ -22,7 +22,7 @@ namespace Mivorio.Empresarial.Negocios.ReformaTributaria
             { "TBL_PEDIDOS_ITENS", "CD_PEDIDO" },
             { "TBL_ORCAMENTOS_ITENS", "CD_ORCAMENTO" },
             { "TBL_NOTAS_FATURAMENTO_ITENS", "CD_LANCAMENTO" },
-            { "TBL_NOTAS_EMITIDAS_ITENS", "CD_LANCAMENTO" },
+            { "TBL_NOTAS_EMITIDAS_ITENS", "CD_NOTA" },
         };
 
         private readonly IRepositorioBase _repositorio;
@@ -62,6 +62,39 @@ namespace Mivorio.Empresarial.Negocios.ReformaTributaria
                               $"WHERE {chave} = @codigo AND CD_ITEM = @item",
                 new DataParameter("cst", classificacao.CodigoCstIbsCbs), new DataParameter("classificacao", classificacao.CodigoClassificacaoTributaria),
                 new DataParameter("base", total), new DataParameter("ibs", ibs), new DataParameter("cbs", cbs), parametros[0], parametros[1]);
+        }
+
+        /// <summary>
+        /// Sums the items' IBS and CBS bases and values into the document's header (tabela is the header's
+        /// table: TBL_PEDIDOS, TBL_ORCAMENTOS, TBL_NOTAS_FATURAMENTO or TBL_NOTAS_EMITIDAS).
+        /// </summary>
+        public void CalcularTotaisCabecalho(string tabela, string codigo, string codigoEntidade)
+        {
+            if (!ChavesItens.TryGetValue((tabela ?? "") + "_ITENS", out var chave) || !int.TryParse(codigo, out var documento))
+                return;
+
+            var colunas = new[] { "VL_BASE_IBS_ESTADUAL", "VL_IBS_ESTADUAL", "VL_BASE_IBS_MUNICIPAL", "VL_IBS_MUNICIPAL", "VL_BASE_CBS", "VL_CBS" };
+            var somas = string.Join(", ", colunas.Select(c => $"{c} = (SELECT ISNULL(SUM(I.{c}), 0) FROM {tabela}_ITENS I WHERE I.{chave} = @codigo)"));
+            _contexto.Executar($"UPDATE {tabela} SET {somas} WHERE {chave} = @codigo", new DataParameter("codigo", documento));
+        }
+
+        /// <summary>
+        /// The operation nature of the material for the customer: the material's, else its subgroup's, else
+        /// the branch's, for a sale inside the branch's state (CD_CME_DUF) or to another state (CD_CME_FUF).
+        /// Null when none is set.
+        /// </summary>
+        public int? BuscarNatureza(int codigoEntidade, int codigoFilial, int codigoMaterial)
+        {
+            var parametros = new[] { new DataParameter("entidade", codigoEntidade), new DataParameter("filial", codigoFilial), new DataParameter("material", codigoMaterial) };
+            var mesmoEstado = _contexto.Consultar<int>(
+                "SELECT COUNT(*) FROM TBL_ENTIDADES E INNER JOIN TBL_ENDERECO_CIDADES C ON C.CD_CIDADE = E.CD_CIDADE, " +
+                "TBL_EMPRESAS_FILIAIS F INNER JOIN TBL_ENTIDADES EF ON EF.CD_ENTIDADE = F.CD_ENTIDADE INNER JOIN TBL_ENDERECO_CIDADES CF ON CF.CD_CIDADE = EF.CD_CIDADE " +
+                "WHERE E.CD_ENTIDADE = @entidade AND F.CD_FILIAL = @filial AND C.CD_ESTADO = CF.CD_ESTADO", parametros).FirstOrDefault() > 0;
+            var campo = mesmoEstado ? "CD_CME_DUF" : "CD_CME_FUF";
+            var natureza = _contexto.Consultar<int?>(
+                $"SELECT COALESCE(NULLIF(M.{campo}, 0), NULLIF(S.{campo}, 0), (SELECT NULLIF(F.{campo}, 0) FROM TBL_EMPRESAS_FILIAIS F WHERE F.CD_FILIAL = @filial)) " +
+                "FROM TBL_MATERIAIS M LEFT JOIN TBL_MATERIAIS_SUBGRUPO S ON S.CD_SUBGRUPO = M.CD_SUBGRUPO WHERE M.CD_MATERIAL = @material", parametros).FirstOrDefault();
+            return natureza > 0 ? natureza : null;
         }
 
         /// <summary>The item's total: quantity times unit price, less discount, plus IPI, ICMS-ST, FCP-ST, freight, insurance and other costs.</summary>

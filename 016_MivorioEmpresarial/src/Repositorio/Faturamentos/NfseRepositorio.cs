@@ -3,7 +3,7 @@ using LinqToDB;
 using LinqToDB.Data;
 using Mivorio.Empresarial.BD;
 using Mivorio.Empresarial.DBO;
-using Mivorio.Empresarial.Entities.Configuracoes.Nfse;
+using Mivorio.Empresarial.Entities.Configuracoes;
 
 namespace Mivorio.Empresarial.Repositorio.Faturamentos
 {

@@ -24,5 +24,14 @@ namespace nMivorio.Utils
         {
             return texto?.Replace(".", "").Replace("-", "").Replace("(", "").Replace(")", "").Replace("/", "");
         }
+
+        /// <summary>
+        /// Only the letters and digits of the text, as CEP and CPF/CNPJ (also alphanumeric) are
+        /// stored ("12.ABC.345/01DE-35" gives "12ABC34501DE35").
+        /// </summary>
+        public static string RemoverCaracteresEspeciais(this string texto)
+        {
+            return texto == null ? null : new string(System.Linq.Enumerable.ToArray(System.Linq.Enumerable.Where(texto, char.IsLetterOrDigit)));
+        }
     }
 }

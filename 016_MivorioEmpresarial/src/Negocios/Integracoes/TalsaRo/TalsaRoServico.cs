@@ -7,7 +7,7 @@ using System.Threading.Tasks;
 using LinqToDB;
 using Mivorio.Empresarial.BD;
 using Mivorio.Empresarial.BD.Tabelas;
-using Mivorio.Empresarial.Entities.Configuracoes.Nfse;
+using Mivorio.Empresarial.Entities.Configuracoes;
 using Mivorio.Empresarial.Entities.Faturamento.Enumeradores;
 using Mivorio.Empresarial.TalsaRo;
 using Mivorio.Empresarial.TalsaRo.Api;

@@ -7,7 +7,7 @@ using IntegradorTerceiroDocFiscal.Enums;
 using LinqToDB;
 using Mivorio.Empresarial.BD;
 using Mivorio.Empresarial.DBO;
-using Mivorio.Empresarial.Entities.Configuracoes.Nfse;
+using Mivorio.Empresarial.Entities.Configuracoes;
 using Mivorio.Empresarial.EstruturaBaseApi.Excecoes;
 using Newtonsoft.Json;
 

@@ -6,7 +6,7 @@ using Mivorio.Empresarial.DBO;
 namespace Mivorio.Empresarial.Repositorio.Faturamentos.NotaCompra
 {
     /// <summary>The purchase-invoice (entry) reads of 026's entry and purchase screens (TBL_COMPRAS_NOTAFISCAL_ENTRADA_ITENS).</summary>
-    public class NotaCompraRepositorio
+    public partial class NotaCompraRepositorio
     {
         private readonly IRepositorioBase _repositorio;
 

@@ -1,6 +1,6 @@
 using LinqToDB.Mapping;
 
-namespace Mivorio.Empresarial.Entities.Configuracoes.Nfse
+namespace Mivorio.Empresarial.Entities.Configuracoes
 {
     /// <summary>
     /// NFS-e settings of a company branch (TBL_NFSE_CONFIGURACOES), as frm_NFSe_Configuracoes keeps them.
@@ -41,5 +41,9 @@ namespace Mivorio.Empresarial.Entities.Configuracoes.Nfse
         /// <summary>The layout version chosen on the screen, as "Descricao (Id)".</summary>
         [Column("NR_VERSAO_SOFTWARE_NFSE")]
         public string VersaoSoftwareNfse { get; set; }
+
+        /// <summary>True when an NFS-e is cancelled only on the city's site, not through the API.</summary>
+        [Column("X_CANCELA_NFSE_SOMENTE_SITE")]
+        public bool CancelarNfseSomentePeloSite { get; set; }
     }
 }

@@ -1,0 +1,28 @@
+namespace Mivorio.Empresarial.Negocios.Contabilidade.Enum
+{
+    /// <summary>
+    /// The document a cost split line belongs to (TBL_CUSTOS_DESDOBRADOS.CD_ORIGEM); the split screen
+    /// gets it as its Tag from the calling screen.
+    /// </summary>
+    public enum OrigemCustosDesdobramentosEnum
+    {
+        NotasFiscaisEntrada = 1,
+        NotasFiscais = 2,
+        OutrasNotas = 3,
+        ContaAReceber = 4,
+        CaixaPequenoMovimentacao = 5,
+        BaixaTitulos = 6,
+        BaixaTitulosAReceber = 7,
+        OrdensServico = 8,
+        OrdensServicoCapa = 9,
+        OrdensProducao = 10,
+        OutrasNotasEntrada = 11,
+        NotaFiscalRapida = 12,
+        TituloPagarParcela = 14,
+        TituloReceberParcela = 15,
+        OrdensCompra = 19,
+        OrdensCompraItem = 20,
+        NotasFiscaisServico = 23,
+        NotasFiscaisEntradaCapa = 40,
+    }
+}

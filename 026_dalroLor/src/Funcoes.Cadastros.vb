@@ -1,0 +1,324 @@
+Imports System.Reflection
+
+Partial Public Module Funcoes
+
+#Region "CONSULTAS COM PARÂMETROS"
+
+    ''' <summary>
+    ''' Primeira coluna da primeira linha de Executar_Consulta (valores nas marcas "?"); Nothing sem linha ou com valor nulo.
+    ''' </summary>
+    Public Function Busca_Valor_Parametros(ByVal Sql As String, ByVal ParamArray Valores() As Object) As Object
+        Dim Tb As ADODB.Recordset = Executar_Consulta(Sql, Valores)
+        Dim Valor As Object = Nothing
+        If Tb.RecordCount > 0 AndAlso Not IsDBNull(Tb.Fields(0).Value) Then Valor = Tb.Fields(0).Value
+        Tb.Close()
+        Return Valor
+    End Function
+
+#End Region
+
+#Region "FILTROS POR FILIAL"
+
+    ''' <summary>
+    ''' Condição (com o seu " AND") que deixa só as entidades da filial logada: DS_FILIAL_ENTIDADE
+    ''' vazio vale para todas; senão a filial deve estar na lista separada por ";".
+    ''' </summary>
+    Public Function Get_Filtro_Entidade_Filial(ByVal Formulario As Form) As String
+        Return " AND (DS_FILIAL_ENTIDADE IS NULL OR DS_FILIAL_ENTIDADE = '' OR DS_FILIAL_ENTIDADE = '" & Codigo_Filial &
+               "' OR DS_FILIAL_ENTIDADE LIKE '%;" & Codigo_Filial & "%' OR DS_FILIAL_ENTIDADE LIKE '%" & Codigo_Filial & ";%')"
+    End Function
+
+    ''' <summary>
+    ''' Condição (com o seu " AND") que deixa só os materiais da filial logada: CD_FILIAL_MATERIAL
+    ''' nulo vale para todas; senão a filial deve estar na lista separada por ";".
+    ''' </summary>
+    Public Function Get_Filtro_Material_Filial(ByVal Formulario As Form) As String
+        Return " AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial &
+               "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%' OR CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+    End Function
+
+#End Region
+
+#Region "CADASTROS"
+
+    ''' <summary>
+    ''' True quando a unidade do material está marcada como inteira (X_INTEIRA): a quantidade não
+    ''' aceita fração.
+    ''' </summary>
+    Public Function Get_Unidade_Inteira(ByVal Codigo_Material As Object) As Boolean
+        Try
+            If Not IsNumeric(Codigo_Material) Then Return False
+            Dim Inteira As Object = Busca_Valor_Parametros("SELECT U.X_INTEIRA FROM DBO.TBL_MATERIAIS M INNER JOIN DBO.TBL_MATERIAIS_UNIDADE U ON U.CD_UNIDADE = M.CD_UNIDADE WHERE M.CD_MATERIAL = ?", CLng(Codigo_Material))
+            Return Inteira IsNot Nothing AndAlso CBool(Inteira)
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, "", ex)
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' True quando Tabela já tem um registro com Campo igual a Codigo; Cod_Empresa maior que 0
+    ''' restringe a busca à empresa (tabelas com CD_EMPRESA).
+    ''' </summary>
+    Public Function Verifica_Existe(ByVal Codigo As String, ByVal Tabela As String, ByVal Campo As String, Optional ByVal Cod_Empresa As Long = 0) As Boolean
+        Try
+            If Trim(Codigo) = "" Then Return False
+            Dim Sql As String = "SELECT COUNT(*) FROM DBO." & Replace(Tabela, "DBO.", "") & " WHERE " & Campo & " = ?"
+            If Cod_Empresa > 0 Then Return CLng(Busca_Valor_Parametros(Sql & " AND CD_EMPRESA = ?", Codigo, Cod_Empresa)) > 0
+            Return CLng(Busca_Valor_Parametros(Sql, Codigo)) > 0
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, "", ex)
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Marca Campo com erro quando o valor já está em outra linha da grade (coluna Coluna, CD_ID
+    ''' diferente de Cd_ID) e a configuração não permite item repetido: X_Permitir_Item_Duplicado_Entrada
+    ''' nas entradas (X_Entrada), X_Permitir_Item_Duplicado nas demais telas.
+    ''' </summary>
+    Public Sub Verifica_Permite_Item_Duplicado(ByVal Cd_ID As String, ByVal Campo As Control, ByVal Coluna As String, ByVal Grade As DataGridView, ByVal X_Entrada As Boolean)
+        Try
+            If If(X_Entrada, X_Permitir_Item_Duplicado_Entrada, X_Permitir_Item_Duplicado) Then Exit Sub
+            If Trim(Campo.Text) = "" Then Exit Sub
+
+            For Each Linha As DataGridViewRow In Grade.Rows
+                If Linha.IsNewRow Then Continue For
+                If CStr(If(Linha.Cells(Coluna).Value, "")) = Trim(Campo.Text) AndAlso CStr(If(Linha.Cells("CD_ID").Value, "")) <> Cd_ID Then
+                    Provider_Erro(frm_Principal.ErrorProvider, Campo, "Item já Informado na Linha " & (Linha.Index + 1) & ".", ErrorIconAlignment.MiddleLeft)
+                    Exit Sub
+                End If
+            Next
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, "", ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' True quando a empresa logada gera a conta contábil das entidades automaticamente
+    ''' (TBL_EMPRESAS.X_GERA_CONTA_CTB_AUTOMATICA).
+    ''' </summary>
+    Public Function Verifica_Empresa_Gera_Conta_Ctb_Automatica() As Boolean
+        Try
+            Dim Gera As Object = Busca_Valor_Parametros("SELECT X_GERA_CONTA_CTB_AUTOMATICA FROM DBO.TBL_EMPRESAS WHERE CD_EMPRESA = ?", Codigo_Empresa)
+            Return Gera IsNot Nothing AndAlso CBool(Gera)
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, "", ex)
+            Return False
+        End Try
+    End Function
+
+#End Region
+
+#Region "VENDAS"
+
+    ''' <summary>
+    ''' Com X_Validar_Entidades_Especificas_Material, um material que tem entidades específicas
+    ''' (TBL_MATERIAIS_ENTIDADES_ESPECIFICAS) só é vendido a elas: para outra entidade avisa e devolve
+    ''' False. Material sem lista, código não numérico ou validação desligada devolvem True.
+    ''' </summary>
+    Public Function Get_Entidade_Especifica(ByVal Cod_Material As Object, ByVal Cod_Entidade As Object) As Boolean
+        Try
+            If Not X_Validar_Entidades_Especificas_Material Then Return True
+            If Not IsNumeric(Cod_Material) OrElse Not IsNumeric(Cod_Entidade) Then Return True
+
+            Dim Total As Long = CLng(Busca_Valor_Parametros("SELECT COUNT(*) FROM DBO.TBL_MATERIAIS_ENTIDADES_ESPECIFICAS WHERE CD_MATERIAL = ?", CLng(Cod_Material)))
+            If Total = 0 Then Return True
+
+            If CLng(Busca_Valor_Parametros("SELECT COUNT(*) FROM DBO.TBL_MATERIAIS_ENTIDADES_ESPECIFICAS WHERE CD_MATERIAL = ? AND CD_ENTIDADE = ?", CLng(Cod_Material), CLng(Cod_Entidade))) > 0 Then Return True
+
+            MsgBox("Produto Liberado Somente para Entidades Específicas!" & vbNewLine &
+                   "Verifique as Entidades Específicas do Produto.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+            Return False
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, "", ex)
+            Return True
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Condição (com o seu " AND") da pesquisa de materiais para a entidade: com
+    ''' X_Validar_Entidades_Especificas_Material só os materiais sem entidades específicas ou com a
+    ''' entidade entre elas; "" com a validação desligada.
+    ''' </summary>
+    Public Function Get_Entidade_Especifica_Filtro(ByVal Cod_Entidade As Object) As String
+        If Not X_Validar_Entidades_Especificas_Material Then Return ""
+        Dim Entidade As Long = If(IsNumeric(Cod_Entidade), CLng(Cod_Entidade), 0)
+        Return " AND (CD_MATERIAL NOT IN (SELECT CD_MATERIAL FROM DBO.TBL_MATERIAIS_ENTIDADES_ESPECIFICAS)" &
+               " OR CD_MATERIAL IN (SELECT CD_MATERIAL FROM DBO.TBL_MATERIAIS_ENTIDADES_ESPECIFICAS WHERE CD_ENTIDADE = " & Entidade & "))"
+    End Function
+
+    ''' <summary>
+    ''' Condição (com o seu " AND") que deixa ao usuário vendedor só as entidades dele: vendedor do
+    ''' cadastro (TBL_ENTIDADES.CD_VENDEDOR) ou um dos vendedores da entidade (TBL_ENTIDADES_VENDEDORES).
+    ''' As subconsultas escrevem cd_entidade em minúsculas: quem troca "CD_ENTIDADE" por outra coluna
+    ''' (CD_CLIENTE) muda só a coluna de fora.
+    ''' </summary>
+    Public Function Verifica_Vendedores_Entidade() As String
+        Return " AND (CD_ENTIDADE IN (SELECT E.cd_entidade FROM DBO.TBL_ENTIDADES E WHERE E.CD_VENDEDOR = " & Codigo_Usuario_Vendedor & ")" &
+               " OR CD_ENTIDADE IN (SELECT V.cd_entidade FROM DBO.TBL_ENTIDADES_VENDEDORES V WHERE V.CD_VENDEDOR = " & Codigo_Usuario_Vendedor & "))"
+    End Function
+
+    ''' <summary>A carteira quando está ativa (TBL_FINANCEIRO_CARTEIRA.X_ATIVO); 0 quando não existe ou está inativa.</summary>
+    Public Function ValidarCarteira(ByVal Cod_Carteira As Object) As Integer
+        Try
+            If Not IsNumeric(Cod_Carteira) Then Return 0
+            Dim Codigo As Object = Busca_Valor_Parametros("SELECT CD_CARTEIRA FROM DBO.TBL_FINANCEIRO_CARTEIRA WHERE CD_CARTEIRA = ? AND X_ATIVO = 1", CLng(Cod_Carteira))
+            Return If(Codigo Is Nothing, 0, CInt(Codigo))
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, "", ex)
+            Return 0
+        End Try
+    End Function
+
+    ''' <summary>A forma de pagamento quando está ativa (TBL_FINANCEIRO_FORMAS_PAGAMENTO.X_ATIVO); 0 quando não existe ou está inativa.</summary>
+    Public Function ValidarFormaDePagamento(ByVal Cod_Forma_Pagamento As Object) As Integer
+        Try
+            If Not IsNumeric(Cod_Forma_Pagamento) Then Return 0
+            Dim Codigo As Object = Busca_Valor_Parametros("SELECT CD_FORMA_PAGAMENTO FROM DBO.TBL_FINANCEIRO_FORMAS_PAGAMENTO WHERE CD_FORMA_PAGAMENTO = ? AND X_ATIVO = 1", CLng(Cod_Forma_Pagamento))
+            Return If(Codigo Is Nothing, 0, CInt(Codigo))
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, "", ex)
+            Return 0
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Vendedor interno da configuração do usuário (CodigoVendedorInternoConfigUsuario): vai para o
+    ''' txt_Vendedor da tela que pediu (frm_Chamou), quando ela está aberta, e é devolvido.
+    ''' </summary>
+    Public Function ObterVendedorInternoConfiguracaoDoUsuario() As Integer
+        Try
+            If CodigoVendedorInternoConfigUsuario <= 0 Then Return 0
+            For Each Tela As Form In Application.OpenForms
+                If Tela.Name = frm_Chamou Then
+                    Dim Campos As Control() = Tela.Controls.Find("txt_Vendedor", True)
+                    If Campos.Length > 0 Then Campos(0).Text = CStr(CodigoVendedorInternoConfigUsuario)
+                    Exit For
+                End If
+            Next
+            Return CInt(CodigoVendedorInternoConfigUsuario)
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, "", ex)
+            Return 0
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Avisa no campo do produto quando ele tem formas de pagamento autorizadas
+    ''' (SEL_MATERIAIS_FORMA_PAGAMENTO_AUTORIZADAS) e a forma escolhida não é uma delas, como
+    ''' Get_Carteira_Autorizada_Material faz com a carteira.
+    ''' </summary>
+    Public Sub Get_Forma_Pagamento_Autorizada_Material(ByVal Campo_Produto As Control, ByVal Cod_Forma_Pagamento As String)
+        Try
+            If Not IsNumeric(Campo_Produto.Text) OrElse Not IsNumeric(Cod_Forma_Pagamento) Then Exit Sub
+
+            frm_Principal.st_Status.Text = "Aguarde... Pesquisando Forma de Pagamento Autorizada."
+            Application.DoEvents()
+
+            Dim Autorizadas As Long = CLng(Busca_Valor_Parametros("SELECT COUNT(*) FROM DBO.SEL_MATERIAIS_FORMA_PAGAMENTO_AUTORIZADAS WHERE CD_MATERIAL = ?", CLng(Campo_Produto.Text)))
+            If Autorizadas > 0 AndAlso CLng(Busca_Valor_Parametros("SELECT COUNT(*) FROM DBO.SEL_MATERIAIS_FORMA_PAGAMENTO_AUTORIZADAS WHERE CD_MATERIAL = ? AND CD_FORMA_PAGAMENTO = ?", CLng(Campo_Produto.Text), CLng(Cod_Forma_Pagamento))) = 0 Then
+                Provider_Erro(frm_Principal.ErrorProvider, Campo_Produto, "Forma de Pagamento não Autorizada para o Produto Atual!", ErrorIconAlignment.MiddleLeft)
+            End If
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, Campo_Produto.FindForm().Name, ex)
+        End Try
+    End Sub
+
+#End Region
+
+#Region "TEXTOS E CLIENTES"
+
+    ''' <summary>O texto sem acentos nem cedilha (nMivorio.Tools.MetodosExtensao.RemoveAcentos).</summary>
+    Public Function RemoveAcentos(ByVal Texto As String) As String
+        Return nMivorio.Tools.MetodosExtensao.RemoveAcentos(Texto)
+    End Function
+
+    ''' <summary>
+    ''' False quando o cliente está com faturamento bloqueado (TBL_ENTIDADES.X_FATURAMENTO_BLOQUEADO)
+    ''' e a forma de pagamento é a prazo, com verificação de crédito (X_VERIFICA_CREDITO); True nos
+    ''' demais casos.
+    ''' </summary>
+    Public Function Get_Cliente_Bloqueado(ByVal Formulario As Form, ByVal Cod_Forma_Pagamento As Object, ByVal Cod_Cliente As Object) As Boolean
+        Try
+            If Not IsNumeric(Cod_Forma_Pagamento) OrElse Not IsNumeric(Cod_Cliente) Then Return True
+
+            Dim Bloqueado As Object = Busca_Valor_Parametros("SELECT X_FATURAMENTO_BLOQUEADO FROM DBO.TBL_ENTIDADES WHERE CD_ENTIDADE = ?", CLng(Cod_Cliente))
+            If Bloqueado Is Nothing OrElse Not CBool(Bloqueado) Then Return True
+
+            Dim A_Prazo As Object = Busca_Valor_Parametros("SELECT X_VERIFICA_CREDITO FROM DBO.TBL_FINANCEIRO_FORMAS_PAGAMENTO WHERE CD_FORMA_PAGAMENTO = ?", CLng(Cod_Forma_Pagamento))
+            Return A_Prazo Is Nothing OrElse Not CBool(A_Prazo)
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, Formulario.Name, ex)
+            Return True
+        End Try
+    End Function
+
+#End Region
+
+#Region "PREÇOS, PARCELAS E CÓDIGOS"
+
+    ''' <summary>True quando o cliente vende pelo preço de custo médio (SEL_CLIENTES.X_PRECO_VENDA_CUSTO_MEDIO).</summary>
+    Public Function Get_Vender_Preco_Custo_Medio_Entidade(ByVal Cod_Entidade As Object) As Boolean
+        Try
+            If Not IsNumeric(Cod_Entidade) Then Return False
+            Dim Custo_Medio As Object = Busca_Valor_Parametros("SELECT X_PRECO_VENDA_CUSTO_MEDIO FROM DBO.SEL_CLIENTES WHERE CD_ENTIDADE = ?", CLng(Cod_Entidade))
+            Return Custo_Medio IsNot Nothing AndAlso CBool(Custo_Medio)
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, "", ex)
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Parte da diferença de arredondamento que vai para a parcela da posição Posicao (1 = primeira):
+    ''' com X_Primeira_Parcela a diferença toda fica na primeira; senão um centavo em cada uma das
+    ''' primeiras parcelas até a diferença acabar (negativa tira um centavo).
+    ''' </summary>
+    Public Function CalcularValorAjusteParcela(ByVal Diferenca As Decimal, ByVal Posicao As Integer, ByVal X_Primeira_Parcela As Boolean) As Decimal
+        If Diferenca = 0 Then Return 0
+        If X_Primeira_Parcela Then Return If(Posicao = 1, Diferenca, 0)
+        Dim Centavos As Integer = CInt(Math.Abs(Math.Round(Diferenca * 100)))
+        Return If(Posicao <= Centavos, Math.Sign(Diferenca) * 0.01D, 0)
+    End Function
+
+    ''' <summary>
+    ''' True para etiqueta de balança: código EAN-13 numérico iniciado por "2" (o código do produto
+    ''' vem a partir do segundo dígito, com NR_DIGITOS_CODBARRA_BALANCA dígitos).
+    ''' </summary>
+    Public Function IsCodigoBalanca(ByVal Codigo As Object) As Boolean
+        Dim Texto As String = Trim(CStr(If(Codigo, "")))
+        Return Texto.Length = 13 AndAlso IsNumeric(Texto) AndAlso Texto.StartsWith("2")
+    End Function
+
+    ''' <summary>
+    ''' Código do produto (CD_MATERIAL) a partir do que foi digitado: o próprio código, o código de
+    ''' barras ou de identificação, ou o código dentro da etiqueta de balança (configuração do PDV da
+    ''' filial); 0 quando nenhum produto é achado.
+    ''' </summary>
+    Public Function VerificarCodigoBarras(ByVal Codigo As String) As Integer
+        Try
+            Codigo = Trim(If(Codigo, ""))
+            If Codigo = "" Then Return 0
+
+            Dim Material As Object = Nothing
+            If IsNumeric(Codigo) AndAlso Codigo.Length <= 10 Then
+                Material = Busca_Valor_Parametros("SELECT CD_MATERIAL FROM DBO.TBL_MATERIAIS WHERE CD_MATERIAL = ?", CLng(Codigo))
+            End If
+            If Material Is Nothing Then
+                Material = Busca_Valor_Parametros("SELECT TOP 1 CD_MATERIAL FROM DBO.TBL_MATERIAIS WHERE CD_CODBARRA = ? OR CD_IDENTIFICACAO = ?", Codigo, Codigo)
+            End If
+            If Material Is Nothing AndAlso IsCodigoBalanca(Codigo) Then
+                Dim Digitos As Object = Busca_Valor_Parametros("SELECT NR_DIGITOS_CODBARRA_BALANCA FROM DBO.TBL_PDV_CONFIGURACOES WHERE CD_EMPRESA = ? AND CD_FILIAL = ?", Codigo_Empresa, Codigo_Filial)
+                If IsNumeric(Digitos) AndAlso CInt(Digitos) > 0 Then Material = CLng(Mid(Codigo, 2, CInt(Digitos)))
+            End If
+            Return If(Material Is Nothing, 0, CInt(Material))
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, "", ex)
+            Return 0
+        End Try
+    End Function
+
+#End Region
+
+End Module
