@@ -142,7 +142,7 @@ Public MustInherit Class Cadastro_Tabela
         End Try
     End Sub
 
-    ''' <summary>True where the openers set Codigo_Pesquisado to the record to show before opening the screen.</summary>
+    ''' <summary>True where the openers set Codigo_Pesquisado to the record to show (as the others do with frm_Nome "CHAMOU_CADASTRO").</summary>
     Protected Overridable ReadOnly Property Localizar_Ao_Abrir As Boolean
         Get
             Return False
@@ -151,7 +151,7 @@ Public MustInherit Class Cadastro_Tabela
 
     Private Sub Cadastro_Tabela_Load(sender As Object, e As EventArgs) Handles Me.Load
         Limpar()
-        If Localizar_Ao_Abrir Then Localizar()
+        If Localizar_Ao_Abrir OrElse frm_Nome = "CHAMOU_CADASTRO" Then Localizar()
     End Sub
 
     Private Sub btn_Novo_Click(sender As Object, e As EventArgs) Handles btn_Novo.Click

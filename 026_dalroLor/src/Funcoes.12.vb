@@ -1,5 +1,3 @@
-Imports Microsoft.VisualBasic.FirstDayOfWeek
-Imports Microsoft.VisualBasic.FirstWeekOfYear
 Imports ADODB
 
 
@@ -70,7 +68,7 @@ Partial Public Module Funcoes
 
             Data_Promocao = ""
             Dim s As String = Format(Dt_Inicio_A_Iterar, "dd/MM/yyyy")
-            Dim X As String = Format(DatePart(DateInterval.Day, Dt_Fim_A_Iterar, Sunday, Jan1), "00") & "/" &
+            Dim X As String = Format(DatePart(DateInterval.Day, Dt_Fim_A_Iterar, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1), "00") & "/" &
                 Dt_Inicio_A_Iterar.ToString("MM/yyyy")
 
             Dim rs As New ADODB.Recordset

@@ -136,7 +136,7 @@ Partial Public Module Funcoes
 			' this check keeps the table lookups from failing.
 			If Ds.Tables.Count > 0 Then
 				If Ds.Tables("TBL_ANALISE_CREDITO").Rows.Count > 0 Then
-					X_Vl_Limite = Format((CDbl(Ds.Tables("TBL_ANALISE_CREDITO").Rows(0)("VL_LIMITE").ToString())), "Standard")
+					X_Vl_Limite = Strings.Format((CDbl(Ds.Tables("TBL_ANALISE_CREDITO").Rows(0)("VL_LIMITE").ToString())), "Standard")
 
 					'VALIDANDO
 					If Not IsNumeric(X_Vl_Limite) Then X_Vl_Limite = "0"
@@ -159,8 +159,8 @@ Partial Public Module Funcoes
 					' Text is built only when a positive limit exists, otherwise an empty string
 					' is returned. Example: limit 5000 with 1500 of debt shows "Limite de Crédito:
 					' 5,000.00  Saldo : 3,500.00".
-					X_Extenso = Space(3) & "Limite de Crédito: " & Format(CDbl(X_Vl_Limite), "Standard") _
-								 & "  Saldo : " & Format(CDbl(X_Vl_Limite) - (CDbl(X_Vl_Titulos_ARec) + CDbl(X_Vl_Cheques_ARec)), "Standard")
+					X_Extenso = Space(3) & "Limite de Crédito: " & Strings.Format(CDbl(X_Vl_Limite), "Standard") _
+								 & "  Saldo : " & Strings.Format(CDbl(X_Vl_Limite) - (CDbl(X_Vl_Titulos_ARec) + CDbl(X_Vl_Cheques_ARec)), "Standard")
 				End If
 			End If
 
@@ -442,11 +442,11 @@ Partial Public Module Funcoes
 		Dim X_Periodo_Fechado As Boolean = False
 		Try
 			If Not IsDate(Dt_Lancamento) Then Exit Function
-			' The time part is dropped so a timestamp matches the day entry of the closing list.
-			Dt_Lancamento = Format(CDate(Dt_Lancamento), "dd/MM/yyyy")
+			' The time part is dropped so a timestamp on the last day still falls inside the period.
+			Dt_Lancamento = Strings.Format(CDate(Dt_Lancamento), "dd/MM/yyyy")
 			' The lookup reads the in-memory list, not the database. Only the first matching entry
 			' is used, and no entry means the period is open.
-			Dim lfechamento_periodo_contabil = From p As Fechamento_Periodo_Contabil In Lista_Fechamento_Periodo_Contabil Where p.Cod_Empresa = Cod_Empresa And p.Cod_Filial = Cod_Filial And CDate(p.Dt_Lancamento) = CDate(Dt_Lancamento)
+			Dim lfechamento_periodo_contabil = From p As Fechamento_Periodo_Contabil In Lista_Fechamento_Periodo_Contabil Where p.Cd_Empresa = Cod_Empresa And p.Cd_Filial = Cod_Filial And CDate(Dt_Lancamento) >= p.Dt_Inicio.Date And CDate(Dt_Lancamento) <= p.Dt_Fim.Date
 			If lfechamento_periodo_contabil.Count > 0 Then
 				X_Periodo_Fechado = lfechamento_periodo_contabil(0).X_Periodo_Fechado
 			End If

@@ -221,7 +221,7 @@ Partial Public Module Funcoes
 
                 Dim listaFilial As String() = Split(textoParaValidacao, ";")
 
-                For Each Filial In listaFilial
+                For Each Filial As String In listaFilial
                     If Filial = "" Then
                         Return "Existem simbolos de ponto e virgula denecessários"
                     End If

@@ -40,7 +40,7 @@ Partial Public Module Funcoes
 
                         strSql = "SELECT CD_ID, CD_MATERIAL, CD_TABELA_PRECO FROM DBO.TBL_PEDIDOS_ITENS WHERE CD_PEDIDO = " & frm_Pedidos.lbl_Cod.Text
 
-                        Mivorio.Empresarial.DBO.Procedures.Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod.Name, "", 0, rst_Itens, strSql)
+                        Procedures.Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod.Name, "", 0, rst_Itens, strSql)
                         strSql = String.Empty
                         If .RecordCount > 0 Then
                             Do While .EOF = False
@@ -67,7 +67,7 @@ Partial Public Module Funcoes
 
                                         ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_PEDIDOS_ITENS SET CD_TABELA_PRECO = " & Cod_Tabela & ", VL_UNITARIO = " & Replace(CDbl(X_Valor_Produto), ",", ".") & ", VL_TOTAL = NR_QUANTIDADE * " & Replace(CDbl(X_Valor_Produto), ",", ".") & " WHERE CD_ID = " & .Fields("CD_ID").Value)
 
-                                        Mivorio.Empresarial.DBO.Procedures.Atualiza_Registro_D4(frm_Pedidos.lbl_Cod.Text, rst_Itens.Fields("CD_ID").Value, "ORCAMENTO_ITEM", True, 1)
+                                        Procedures.Atualiza_Registro_D4(frm_Pedidos.lbl_Cod.Text, rst_Itens.Fields("CD_ID").Value, "ORCAMENTO_ITEM", True, 1)
                                     End If
                                 End If
 
@@ -88,7 +88,7 @@ Partial Public Module Funcoes
 
                         strSql = "SELECT CD_ID, CD_MATERIAL, CD_TABELA_PRECO, VL_DESCONTO, PR_DESCONTO  FROM DBO.TBL_ORCAMENTOS_ITENS WHERE CD_ORCAMENTO = " & frm_Orcamentos.lbl_Cod.Text
 
-                        Mivorio.Empresarial.DBO.Procedures.Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod.Name, "", 0, rst_Itens, strSql)
+                        Procedures.Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod.Name, "", 0, rst_Itens, strSql)
                         strSql = String.Empty
                         If .RecordCount > 0 Then
                             Do While .EOF = False
@@ -152,7 +152,7 @@ Partial Public Module Funcoes
 
                                 ConexaoBd.CnBanco.Execute($"UPDATE DBO.TBL_ORCAMENTOS_ITENS SET VL_DESCONTO = {Replace(Convert.ToDouble(retornoValoresIndice.ValorDesconto), ",", ".")}, PR_DESCONTO={Replace(Convert.ToDouble(retornoValoresIndice.PercentualDesconto), ",", ".")}, VL_UNITARIO = {Replace(Convert.ToDouble(retornoValoresIndice.ValorVenda), ",", ".")}, VL_TOTAL = ((NR_QUANTIDADE * {Replace(Convert.ToDouble(retornoValoresIndice.ValorVenda), ",", ".")}) - {Replace(Convert.ToDouble(retornoValoresIndice.ValorDesconto), ",", ".")}) WHERE CD_ID = { .Fields("CD_ID").Value}")
 
-                                Mivorio.Empresarial.DBO.Procedures.Atualiza_Registro_D4(frm_Orcamentos.lbl_Cod.Text, rst_Itens.Fields("CD_ID").Value, "ORCAMENTO_ITEM", True, 1)
+                                Procedures.Atualiza_Registro_D4(frm_Orcamentos.lbl_Cod.Text, rst_Itens.Fields("CD_ID").Value, "ORCAMENTO_ITEM", True, 1)
                                 .MoveNext()
                             Loop
                         End If
@@ -171,7 +171,7 @@ Partial Public Module Funcoes
 
                     strSql = "SELECT CD_ID, CD_MATERIAL, CD_TABELA_PRECO, DT_INICIO_PROMOCAO, DT_FIM_PROMOCAO FROM DBO.TBL_ORCAMENTOS_ITENS WHERE CD_ORCAMENTO = " & frm_Orcamentos_Balcao.lbl_Cod.Text
 
-                    Mivorio.Empresarial.DBO.Procedures.Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod.Name, "", 0, rst_Itens, strSql)
+                    Procedures.Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod.Name, "", 0, rst_Itens, strSql)
                     strSql = String.Empty
                     If rst_Itens.RecordCount > 0 Then
                         Do While rst_Itens.EOF = False
@@ -250,7 +250,7 @@ Partial Public Module Funcoes
                                 ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_ORCAMENTOS_ITENS SET VL_UNITARIO = " & Replace(CDbl(X_Valor_Produto), ",", ".") & ", VL_TOTAL = NR_QUANTIDADE * " & Replace(CDbl(X_Valor_Produto), ",", ".") & " WHERE CD_ID = " & rst_Itens.Fields("CD_ID").Value & " AND CD_MATERIAL = " & rst_Itens.Fields("CD_MATERIAL").Value)
                             End If
 
-                            Mivorio.Empresarial.DBO.Procedures.Atualiza_Registro_D4(frm_Orcamentos_Balcao.lbl_Cod.Text, rst_Itens.Fields("CD_ID").Value, "ORCAMENTO_ITEM", True, 1)
+                            Procedures.Atualiza_Registro_D4(frm_Orcamentos_Balcao.lbl_Cod.Text, rst_Itens.Fields("CD_ID").Value, "ORCAMENTO_ITEM", True, 1)
 
                             rst_Itens.MoveNext()
                         Loop

@@ -58,27 +58,27 @@ Partial Public Module Funcoes
                                 ' the current culture. For example, PIS 6.5 and COFINS 30 under
                                 ' pt-BR give "Ret. Impostos: PIS: R$ 6,50 COFINS: R$ 30,00 Vl.
                                 ' Tot. Retenção: 36,50".
-                                mensagemImpostosRetidos = mensagemImpostosRetidos + " ISS: R$ " + Format(Decimal.Round(rst.Fields("valorIssRetido").Value, 2), "Standard")
+                                mensagemImpostosRetidos = mensagemImpostosRetidos + " ISS: R$ " + Strings.Format(Decimal.Round(rst.Fields("valorIssRetido").Value, 2), "Standard")
                             End If
                         End If
 
                         If CDbl(rst.Fields("valorPisRetido").Value) > 0 Then
-                            mensagemImpostosRetidos = mensagemImpostosRetidos + " PIS: R$ " + Format(Decimal.Round(rst.Fields("valorPisRetido").Value, 2), "Standard")
+                            mensagemImpostosRetidos = mensagemImpostosRetidos + " PIS: R$ " + Strings.Format(Decimal.Round(rst.Fields("valorPisRetido").Value, 2), "Standard")
                         End If
                         If CDbl(rst.Fields("valorCofinsRetido").Value) > 0 Then
-                            mensagemImpostosRetidos = mensagemImpostosRetidos + " COFINS: R$ " + Format(Decimal.Round(rst.Fields("valorCofinsRetido").Value, 2), "Standard")
+                            mensagemImpostosRetidos = mensagemImpostosRetidos + " COFINS: R$ " + Strings.Format(Decimal.Round(rst.Fields("valorCofinsRetido").Value, 2), "Standard")
                         End If
                         If CDbl(rst.Fields("valorCsllRetido").Value) > 0 Then
-                            mensagemImpostosRetidos = mensagemImpostosRetidos + " CSLL: R$ " + Format(Decimal.Round(rst.Fields("valorCsllRetido").Value, 2), "Standard")
+                            mensagemImpostosRetidos = mensagemImpostosRetidos + " CSLL: R$ " + Strings.Format(Decimal.Round(rst.Fields("valorCsllRetido").Value, 2), "Standard")
                         End If
                         If CDbl(rst.Fields("valorIrrfRetido").Value) > 0 Then
-                            mensagemImpostosRetidos = mensagemImpostosRetidos + " IRRF: R$ " + Format(Decimal.Round(rst.Fields("valorIrrfRetido").Value, 2), "Standard")
+                            mensagemImpostosRetidos = mensagemImpostosRetidos + " IRRF: R$ " + Strings.Format(Decimal.Round(rst.Fields("valorIrrfRetido").Value, 2), "Standard")
                         End If
                         If CDbl(rst.Fields("valorInssRetido").Value) > 0 Then
-                            mensagemImpostosRetidos = mensagemImpostosRetidos + " INSS: R$ " + Format(Decimal.Round(rst.Fields("valorInssRetido").Value, 2), "Standard")
+                            mensagemImpostosRetidos = mensagemImpostosRetidos + " INSS: R$ " + Strings.Format(Decimal.Round(rst.Fields("valorInssRetido").Value, 2), "Standard")
                         End If
 
-                        mensagemImpostosRetidos = mensagemImpostosRetidos + " Vl. Tot. Retenção: " + Format(Decimal.Round(rst.Fields("valorTotalRetencao").Value, 2), "Standard")
+                        mensagemImpostosRetidos = mensagemImpostosRetidos + " Vl. Tot. Retenção: " + Strings.Format(Decimal.Round(rst.Fields("valorTotalRetencao").Value, 2), "Standard")
 
                         ' If the item has no existing text, the note becomes the whole field.
                         ' Otherwise the note is appended after one space. LEN of NULL is NULL,

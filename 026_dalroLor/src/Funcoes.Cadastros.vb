@@ -321,4 +321,303 @@ Partial Public Module Funcoes
 
 #End Region
 
+#Region "CARTEIRA"
+
+    ''' <summary>
+    ''' Valor de venda que a carteira da tela usa (TBL_FINANCEIRO_CARTEIRA.NR_PADRAO_VALOR_VENDA: 0 não
+    ''' configurado, 1 valor de venda, 2 valor de venda 2). Nr_Tela diz de qual tela vem a carteira:
+    ''' 1 orçamento, 2 orçamento balcão, 3 pedido, 4 pedido balcão, 5 pedido rápido, 6 pré-venda,
+    ''' 7 pré-venda simplificada, 8 nota fiscal, 9 nota fiscal simplificada.
+    ''' </summary>
+    Public Function Get_Valor_Venda_Carteira(ByVal Nr_Tela As Integer) As Integer
+        Try
+            Dim Carteira As String = ""
+            Select Case Nr_Tela
+                Case 1 : Carteira = frm_Orcamentos.txt_Carteira.Text
+                Case 2 : Carteira = frm_Orcamentos_Balcao.txt_Carteira.Text
+                Case 3 : Carteira = frm_Pedidos.txt_Carteira.Text
+                Case 4 : Carteira = frm_Pedidos_Balcao.txt_Carteira.Text
+                Case 5 : Carteira = frm_Pedidos_Rapido.txt_Carteira.Text
+                Case 6 : Carteira = frm_Pre_Venda.txt_Carteira.Text
+                Case 7 : Carteira = frm_Pre_Venda_Simplificado.txt_Carteira.Text
+                Case 8 : Carteira = frm_Notas_Faturamento.txt_Carteira.Text
+                Case 9 : Carteira = frm_Notas_Faturamento_Simplificado.txt_Carteira.Text
+            End Select
+            If Not IsNumeric(Carteira) Then Return 0
+
+            Dim Padrao As Object = Busca_Valor_Parametros("SELECT NR_PADRAO_VALOR_VENDA FROM DBO.TBL_FINANCEIRO_CARTEIRA WHERE CD_CARTEIRA = ?", CLng(Carteira))
+            Return If(IsNumeric(Padrao), CInt(Padrao), 0)
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, "", ex)
+            Return 0
+        End Try
+    End Function
+
+#End Region
+
+#Region "FILIAL"
+
+    ''' <summary>
+    ''' True quando os dados adicionais da filial logada têm a integração SKC preenchida (servidor e
+    ''' banco de dados SKC em TBL_EMPRESAS_FILIAIS_DADOS_ADICIONAIS).
+    ''' </summary>
+    Public Function Verifica_Dados_Adicionais_Filial() As Boolean
+        Try
+            Return CLng(Busca_Valor_Parametros("SELECT COUNT(*) FROM DBO.TBL_EMPRESAS_FILIAIS_DADOS_ADICIONAIS WHERE CD_EMPRESA = ? AND CD_FILIAL = ?" &
+                                               " AND ISNULL(DS_ENDERECO_SERVIDOR_SKC, '') <> '' AND ISNULL(DS_BANCO_DADOS_SKC, '') <> ''", Codigo_Empresa, Codigo_Filial)) > 0
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, "", ex)
+            Return False
+        End Try
+    End Function
+
+#End Region
+
+#Region "METRAGEM"
+
+    ''' <summary>
+    ''' Total do item: quantidade × metros quadrados × valor unitário quando o material calcula por
+    ''' metro quadrado (X_CALCULA_METRO_QUADRADO) e a área foi calculada; senão quantidade × valor.
+    ''' </summary>
+    Public Function CalcularValorTotalMetragem(ByVal Cod_Material As Object, ByVal Metro_Quadrado As Decimal, ByVal Quantidade As Object, ByVal Valor_Unitario As Object) As Decimal
+        Try
+            Dim Qtde As Decimal = If(IsNumeric(Quantidade), CDec(Quantidade), 0D)
+            Dim Valor As Decimal = If(IsNumeric(Valor_Unitario), CDec(Valor_Unitario), 0D)
+
+            If Metro_Quadrado > 0 AndAlso IsNumeric(Cod_Material) Then
+                Dim Por_Metro As Object = Busca_Valor_Parametros("SELECT X_CALCULA_METRO_QUADRADO FROM DBO.TBL_MATERIAIS WHERE CD_MATERIAL = ?", CLng(Cod_Material))
+                If Por_Metro IsNot Nothing AndAlso CBool(Por_Metro) Then Return Qtde * Metro_Quadrado * Valor
+            End If
+            Return Qtde * Valor
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, "", ex)
+            Return 0
+        End Try
+    End Function
+
+#End Region
+
+#Region "FORMA DE PAGAMENTO AUTORIZADA"
+
+    ''' <summary>
+    ''' False só quando o produto tem formas de pagamento autorizadas
+    ''' (SEL_MATERIAIS_FORMA_PAGAMENTO_AUTORIZADAS) e a forma escolhida não é uma delas; códigos não
+    ''' numéricos passam.
+    ''' </summary>
+    Public Function X_Forma_Pagamento_Autorizada_Material(ByVal Formulario As Form, ByVal Codigo As Object, ByVal Cod_Forma_Pagamento As String) As Boolean
+        Try
+            If Not IsNumeric(Codigo) OrElse Not IsNumeric(Cod_Forma_Pagamento) Then Return True
+
+            frm_Principal.st_Status.Text = "Aguarde... Pesquisando Forma de Pagamento Autorizada."
+            Application.DoEvents()
+
+            If CLng(Busca_Valor_Parametros("SELECT COUNT(*) FROM DBO.SEL_MATERIAIS_FORMA_PAGAMENTO_AUTORIZADAS WHERE CD_MATERIAL = ?", CLng(Codigo))) = 0 Then Return True
+            Return CLng(Busca_Valor_Parametros("SELECT COUNT(*) FROM DBO.SEL_MATERIAIS_FORMA_PAGAMENTO_AUTORIZADAS WHERE CD_MATERIAL = ? AND CD_FORMA_PAGAMENTO = ?", CLng(Codigo), CLng(Cod_Forma_Pagamento))) > 0
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, Formulario.Name, ex)
+            Return True
+        End Try
+    End Function
+
+#End Region
+
+#Region "REGRAS DE IMPOSTOS DA NATUREZA"
+
+    ''' <summary>Visão dos itens e coluna do lançamento de cada origem das regras de impostos.</summary>
+    Private Function Itens_Origem_Regra(ByVal Nr_Origem As Long, ByRef Chave As String) As String
+        Select Case Nr_Origem
+            Case 0 : Chave = "CD_ENTRADA" : Return "SEL_COMPRAS_NOTAFISCAL_ENTRADA_ITENS"
+            Case 1 : Chave = "CD_LANCAMENTO" : Return "SEL_NOTAS_FATURAMENTO_ITENS"
+            Case 2 : Chave = "CD_NOTA" : Return "SEL_NOTAS_EMITIDAS_ITENS"
+            Case 3 : Chave = "CD_PEDIDO" : Return "SEL_PEDIDOS_ITENS"
+            Case 5 : Chave = "CD_ORCAMENTO" : Return "SEL_ORCAMENTOS_ITENS"
+            Case 6 : Chave = "CD_ORDEM_COMPRA" : Return "SEL_COMPRAS_ORDEM_COMPRA_ITENS"
+        End Select
+        Return ""
+    End Function
+
+    ''' <summary>
+    ''' Aplica ao item as regras de cálculo da natureza (colunas DS_REGRA_* da visão dos itens, com
+    ''' os "@" tirados): bases de ICMS, ICMS ST, IPI e PIS, valores de IPI, ICMS e ICMS ST e receita
+    ''' de PIS/COFINS. Origem: 0 entrada, 1 nota fiscal, 2 outras notas, 3 pedido, 5 orçamento,
+    ''' 6 ordem de compra.
+    ''' </summary>
+    Public Sub Regra_Calculo_Impostos(ByVal Formulario As Form, ByVal Cod_Lancamento As Object, ByVal Cod_Item As Object,
+                                      Optional ByVal Nr_Origem As Long = 1, Optional ByVal isIgnorarAcoesEmpresarial As Boolean = False)
+        Try
+            Dim Chave As String = ""
+            Dim Visao As String = Itens_Origem_Regra(Nr_Origem, Chave)
+            If Visao = "" OrElse Not IsNumeric(Cod_Lancamento) OrElse Not IsNumeric(Cod_Item) Then Exit Sub
+
+            Dim Itens As ADODB.Recordset = Executar_Consulta("SELECT * FROM DBO." & Visao & " WHERE " & Chave & " = ? AND CD_ITEM = ?", CLng(Cod_Lancamento), CLng(Cod_Item))
+            If Itens.RecordCount > 0 Then Aplicar_Regras_Impostos_Item(Itens, CStr(Cod_Lancamento), Nr_Origem)
+            Itens.Close()
+
+            Atualizar_Menu_Status("Pronto.", isIgnorarAcoesEmpresarial)
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, Formulario.Name, ex)
+        End Try
+    End Sub
+
+    ''' <summary>Aplica as regras de impostos da natureza (Regra_Calculo_Impostos) a todos os itens do lançamento.</summary>
+    Public Sub Verifica_Regra_Impostos(ByVal Formulario As Form, ByVal Cod_Lancamento As Object, Optional ByVal Nr_Origem As Long = 1)
+        Try
+            Dim Chave As String = ""
+            Dim Visao As String = Itens_Origem_Regra(Nr_Origem, Chave)
+            If Visao = "" OrElse Not IsNumeric(Cod_Lancamento) Then Exit Sub
+
+            frm_Principal.st_Status.Text = "Aguarde... Verificando Regras de Impostos."
+            Application.DoEvents()
+
+            Dim Itens As ADODB.Recordset = Executar_Consulta("SELECT * FROM DBO." & Visao & " WHERE " & Chave & " = ? ORDER BY CD_ITEM", CLng(Cod_Lancamento))
+            While Not Itens.EOF
+                Aplicar_Regras_Impostos_Item(Itens, CStr(Cod_Lancamento), Nr_Origem)
+                Itens.MoveNext()
+            End While
+            Itens.Close()
+
+            frm_Principal.st_Status.Text = "Pronto."
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, Formulario.Name, ex)
+        End Try
+    End Sub
+
+    Private Sub Aplicar_Regras_Impostos_Item(ByVal Item As ADODB.Recordset, ByVal Cod_Lancamento As String, ByVal Nr_Origem As Long)
+        Dim Colunas As New List(Of String)
+        For i As Integer = 0 To Item.Fields.Count - 1
+            Colunas.Add(UCase(Item.Fields(i).Name))
+        Next
+        Dim Valor = Function(Coluna As String) As Object
+                        Return If(Colunas.Contains(Coluna), Item.Fields(Coluna).Value, DBNull.Value)
+                    End Function
+        Dim Regra = Function(Coluna As String) As String
+                        Dim Texto As Object = Valor(Coluna)
+                        Return If(IsDBNull(Texto), "", Replace(CStr(Texto), "@", ""))
+                    End Function
+
+        Dim Cod_Item As String = CStr(Item.Fields("CD_ITEM").Value)
+        Dim Pauta As Object = Valor("VL_VALOR_PAUTA")
+
+        RegraCalculoImpostosAtualizarValorBaseIcmsRegraNatureza(Cod_Lancamento, Cod_Item, Nr_Origem, Regra("DS_REGRA_BASE_ICMS"), Pauta)
+        RegraCalculoImpostosAtualizarValorBaseIcmsSubstituicaoTributariaRegraNatureza(Cod_Lancamento, Cod_Item, Nr_Origem, Regra("DS_REGRA_BASE_ICMSST"), Pauta)
+        RegraCalculoImpostosAtualizarValorBaseIpiRegraNatureza(Cod_Lancamento, Cod_Item, Nr_Origem, Regra("DS_REGRA_BASE_IPI"), Pauta)
+        If Regra("DS_REGRA_BASE_PIS") <> "" Then RegraCalculoImpostosAtualizarValorBasePisRegraNatureza(Cod_Lancamento, Cod_Item, Nr_Origem, Regra("DS_REGRA_BASE_PIS"), Item)
+        RegraCalculoImpostosAtualizarValorIpiRegraNatureza(Cod_Lancamento, Cod_Item, Nr_Origem, Regra("DS_REGRA_VALOR_IPI"), Pauta)
+        RegraCalculoImpostosAtualizarValorIcmsRegraNatureza(Cod_Lancamento, Cod_Item, Nr_Origem, Regra("DS_REGRA_VALOR_ICMS"), Pauta, Valor("X_ICMS_TOTAL_NF"))
+        RegraCalculoImpostosAtualizarValorIcmsSubstituicaoTributariaRegraNatureza(Cod_Lancamento, Cod_Item, Nr_Origem, Regra("DS_REGRA_VALOR_ICMSST"), Pauta)
+        RegraCalculoImpostosAtualizarValorReceitaPisCofinsRegraNatureza(Cod_Lancamento, Cod_Item, Nr_Origem, Regra("DS_REGRA_RECEITA_PIS_COFINS"))
+    End Sub
+
+#End Region
+
+#Region "LIMITE DE CRÉDITO"
+
+    ''' <summary>
+    ''' True quando o cliente tem crédito para o documento: formas de pagamento sem verificação de
+    ''' crédito (X_VERIFICA_CREDITO) passam; nas demais o valor do documento deve caber no saldo do
+    ''' limite (Get_Saldo_Limite_Credito: limite da análise de crédito menos parcelas e cheques em
+    ''' aberto). Com X_Mensagem avisa quando não cabe. Tabela, Origem e Codigo dizem de que documento
+    ''' se trata (o aviso mostra o código).
+    ''' </summary>
+    Public Function Verifica_Limite_Credito(ByVal X_Mensagem As Boolean, ByVal Cod_Forma_Pagamento As Object, ByVal Cod_Entidade As Object, ByVal Vl_Documento As Object,
+                                            ByVal Tabela As String, ByVal Origem As Mivorio.Empresarial.Entities.Faturamento.OrigemPagamento, ByVal Codigo As Object,
+                                            Optional ByVal Ds_Complemento As String = "") As Boolean
+        Try
+            If Not IsNumeric(Cod_Forma_Pagamento) OrElse Not IsNumeric(Cod_Entidade) Then Return True
+
+            Dim Verifica As Object = Busca_Valor_Parametros("SELECT X_VERIFICA_CREDITO FROM DBO.TBL_FINANCEIRO_FORMAS_PAGAMENTO WHERE CD_FORMA_PAGAMENTO = ?", CLng(Cod_Forma_Pagamento))
+            If Verifica Is Nothing OrElse Not CBool(Verifica) Then Return True
+
+            Dim Saldo As String = ""
+            Get_Saldo_Limite_Credito(CStr(Cod_Entidade), Saldo)
+            Dim Valor As Double = If(IsNumeric(Vl_Documento), CDbl(Vl_Documento), 0)
+            If Valor <= CDbl(Saldo) Then Return True
+
+            If X_Mensagem Then
+                MsgBox("LIMITE DE CRÉDITO INSUFICIENTE!" & vbNewLine &
+                       "Saldo do Limite: " & Format(CDbl(Saldo), "Standard") & vbNewLine &
+                       "Valor do Documento" & If(IsNumeric(Codigo), " " & CStr(Codigo), "") & ": " & Format(Valor, "Standard") &
+                       If(Trim(Ds_Complemento) <> "", vbNewLine & Ds_Complemento, ""), MsgBoxStyle.Exclamation, My.Application.Info.Title)
+            End If
+            Return False
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, "", ex)
+            Return False
+        End Try
+    End Function
+
+#End Region
+
+#Region "CNAE"
+
+    ''' <summary>Só os dígitos do código CNAE ("6201-5/01" dá "6201501"); "0" quando não há nenhum.</summary>
+    Public Function ObterCodigoCnaeFormatado(ByVal Codigo_Cnae As Object) As String
+        Dim Digitos As String = New String(CStr(If(IsDBNull(Codigo_Cnae), "", If(Codigo_Cnae, ""))).Where(Function(c) Char.IsDigit(c)).ToArray())
+        Return If(Digitos = "", "0", Digitos)
+    End Function
+
+#End Region
+
+#Region "ENTIDADES ESTRANGEIRAS"
+
+    ''' <summary>Grava o registro internacional gerado (código da entidade com 11 dígitos) no cadastro da entidade.</summary>
+    Public Sub gerarCodigoInternacional(ByVal Cod_Entidade As Long, ByVal Nr_Registro_Internacional As String)
+        Try
+            Executar_Consulta("UPDATE DBO.TBL_ENTIDADES SET NR_REGISTRO_INTERNACIONAL = ? WHERE CD_ENTIDADE = ?", Nr_Registro_Internacional, Cod_Entidade)
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, "", ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' O registro internacional na máscara de documento com que fica no plano de contas: 11 dígitos
+    ''' como CPF (###.###.###-##), 14 como CNPJ (##.###.###/####-##); outro texto volta como está.
+    ''' </summary>
+    Public Function Formata_RegistroInternacional(ByVal Nr_Registro As String) As String
+        Dim Digitos As String = New String(If(Nr_Registro, "").Where(Function(c) Char.IsDigit(c)).ToArray())
+        Select Case Digitos.Length
+            Case 11 : Return nMivorio.Tools.MetodosExtensao.SetMascara(Digitos, "###.###.###-##")
+            Case 14 : Return nMivorio.Tools.MetodosExtensao.SetMascara(Digitos, "##.###.###/####-##")
+        End Select
+        Return Nr_Registro
+    End Function
+
+#End Region
+
+#Region "TABELA DE PREÇOS"
+
+    ''' <summary>
+    ''' Preço unitário do material na tabela de preços (SEL_TABELA_PRECOS_ITENS): primeiro a linha da
+    ''' forma de pagamento ou da carteira; sem nenhuma, a linha geral (sem forma nem carteira). "0"
+    ''' quando não há preço positivo.
+    ''' </summary>
+    Public Function Get_Valores_Tabela_Preco(ByVal Cod_Tabela As Object, ByVal Cod_Material As Object, ByVal Cod_Forma_Pagamento As Object, ByVal Cod_Carteira As Object) As String
+        Try
+            If Not IsNumeric(Cod_Tabela) OrElse Not IsNumeric(Cod_Material) Then Return "0"
+
+            frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela de Preço [Produto - " & CStr(Cod_Material) & "]."
+            Application.DoEvents()
+
+            Dim Itens As ADODB.Recordset = Executar_Consulta("SELECT VL_UNITARIO FROM DBO.SEL_TABELA_PRECOS_ITENS WHERE CD_TABELA_PRECO = ? AND CD_MATERIAL = ? AND (CD_FORMA_PAGAMENTO = ? OR CD_CARTEIRA = ?)",
+                                                             CLng(Cod_Tabela), CLng(Cod_Material), CLng(Val(Cod_Forma_Pagamento)), CLng(Val(Cod_Carteira)))
+            If Itens.RecordCount = 0 Then
+                Itens.Close()
+                Itens = Executar_Consulta("SELECT VL_UNITARIO FROM DBO.SEL_TABELA_PRECOS_ITENS WHERE CD_TABELA_PRECO = ? AND CD_MATERIAL = ? AND CD_FORMA_PAGAMENTO IS NULL AND CD_CARTEIRA IS NULL",
+                                          CLng(Cod_Tabela), CLng(Cod_Material))
+            End If
+
+            Dim Preco As String = "0"
+            If Itens.RecordCount > 0 AndAlso IsNumeric(Itens.Fields("VL_UNITARIO").Value) AndAlso CDbl(Itens.Fields("VL_UNITARIO").Value) > 0 Then Preco = CStr(Itens.Fields("VL_UNITARIO").Value)
+            Itens.Close()
+
+            frm_Principal.st_Status.Text = "Pronto."
+            Return Preco
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, "", ex)
+            Return "0"
+        End Try
+    End Function
+
+#End Region
+
 End Module

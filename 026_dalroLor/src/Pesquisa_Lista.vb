@@ -93,13 +93,18 @@ Public MustInherit Class Pesquisa_Lista
             Dim Valores As New List(Of Object)
             Dim Sql As String = Consulta(Valores)
             If Sql Is Nothing Then dgv_Pesquisa.DataSource = Nothing : Exit Sub
-            Dim Tabela = Tabela_Recordset(Executar_Consulta(Sql, Valores.ToArray()))
+            Dim Tabela = Ler_Linhas(Sql, Valores)
             If Trim(txt_Texto.Text) <> "" Then Tabela.DefaultView.RowFilter = "CONVERT(" & Campo_Descricao & ", 'System.String') LIKE '%" & Trim(txt_Texto.Text).Replace("'", "''") & "%'"
             dgv_Pesquisa.DataSource = Tabela.DefaultView
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
+
+    ''' <summary>The rows of the query, read on CnBanco (a search of another database reads them there).</summary>
+    Protected Overridable Function Ler_Linhas(ByVal Sql As String, ByVal Valores As List(Of Object)) As DataTable
+        Return Tabela_Recordset(Executar_Consulta(Sql, Valores.ToArray()))
+    End Function
 
     Private Sub Selecionar()
         Try

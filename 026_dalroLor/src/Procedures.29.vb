@@ -753,7 +753,7 @@ Partial Public Module Procedures
                                 Dim Data_Atualizacao As String = Busca_DataHora_Servidor(4)
                                 ' The return type comes from the first row only and is applied to
                                 ' every item of the note.
-                                Nota_Emitida_Tipo_Devolucao = CType(DbExtensions.ToInt(.Fields("CD_TIPO_DEVOLUCAO").Value), ETipoDevolucao)
+                                Nota_Emitida_Tipo_Devolucao = CType(ExtensoesConversao.ToInt(.Fields("CD_TIPO_DEVOLUCAO").Value), ETipoDevolucao)
                                 ' Entity, cost center and purchase account are looked up once per
                                 ' note, not per item.
                                 Nota_Emitida_Entidade = Mivorio.Empresarial.DBO.RepositorioBaseEmpresarial.ObterInstancia.BuscarPorQuery(Of Integer)($"SELECT CD_ENTIDADE FROM SEL_NOTAS_EMITIDAS WHERE CD_NOTA = {Cod_Lancamento}")
@@ -772,17 +772,17 @@ Partial Public Module Procedures
                                     ' Operation 1 takes the entrada account and purchase centers;
                                     ' any other value takes the saída account and sale centers.
                                     If Rst_Desdobramento.Fields("CD_OPERACAO").Value = 1 Then
-                                        Cd_Conta_Gerencial_Produto = DbExtensions.ToInt(Rst_Desdobramento.Fields("CD_CONTA_GERENCIAL_ENTRADA").Value)
+                                        Cd_Conta_Gerencial_Produto = ExtensoesConversao.ToInt(Rst_Desdobramento.Fields("CD_CONTA_GERENCIAL_ENTRADA").Value)
 
                                         ' For sale-type returns the sale-return cost center is
                                         ' tried first, and the purchase center is used when it is
                                         ' missing or zero.
                                         If {ETipoDevolucao.TotalVenda, ETipoDevolucao.ParcialVenda, ETipoDevolucao.CupomFiscal, ETipoDevolucao.TotalVendaOutrasNotas,
                                             ETipoDevolucao.ParcialVendaOutrasNotas}.Contains(Nota_Emitida_Tipo_Devolucao) Then
-                                            Cd_Centro_Custo_Produto = DbExtensions.ToInt(Rst_Desdobramento.Fields("CD_CENTRO_CUSTO_VENDA_DEVOLUCAO").Value)
+                                            Cd_Centro_Custo_Produto = ExtensoesConversao.ToInt(Rst_Desdobramento.Fields("CD_CENTRO_CUSTO_VENDA_DEVOLUCAO").Value)
                                         End If
 
-                                        If Cd_Centro_Custo_Produto <= 0 Then Cd_Centro_Custo_Produto = DbExtensions.ToInt(Rst_Desdobramento.Fields("CD_CENTRO_CUSTO_COMPRA").Value)
+                                        If Cd_Centro_Custo_Produto <= 0 Then Cd_Centro_Custo_Produto = ExtensoesConversao.ToInt(Rst_Desdobramento.Fields("CD_CENTRO_CUSTO_COMPRA").Value)
 
                                         ' In operation 1 the entity's cost center, when it has
                                         ' one, overrides the return and purchase centers chosen
@@ -793,16 +793,16 @@ Partial Public Module Procedures
 
                                         If Cd_Conta_Gerencial_Compras_Entidade > 0 Then Cd_Conta_Gerencial_Produto = Cd_Conta_Gerencial_Compras_Entidade
                                     Else
-                                        Cd_Conta_Gerencial_Produto = DbExtensions.ToInt(Rst_Desdobramento.Fields("CD_CONTA_GERENCIAL_SAIDA").Value)
+                                        Cd_Conta_Gerencial_Produto = ExtensoesConversao.ToInt(Rst_Desdobramento.Fields("CD_CONTA_GERENCIAL_SAIDA").Value)
 
                                         ' For purchase returns the purchase-return cost center is
                                         ' tried first, and the sale center is used when it is
                                         ' missing or zero.
                                         If {ETipoDevolucao.TotalCompra, ETipoDevolucao.ParcialCompra}.Contains(Nota_Emitida_Tipo_Devolucao) Then
-                                            Cd_Centro_Custo_Produto = DbExtensions.ToInt(Rst_Desdobramento.Fields("CD_CENTRO_CUSTO_COMPRA_DEVOLUCAO").Value)
+                                            Cd_Centro_Custo_Produto = ExtensoesConversao.ToInt(Rst_Desdobramento.Fields("CD_CENTRO_CUSTO_COMPRA_DEVOLUCAO").Value)
                                         End If
 
-                                        If Cd_Centro_Custo_Produto <= 0 Then Cd_Centro_Custo_Produto = DbExtensions.ToInt(Rst_Desdobramento.Fields("CD_CENTRO_CUSTO_VENDA").Value)
+                                        If Cd_Centro_Custo_Produto <= 0 Then Cd_Centro_Custo_Produto = ExtensoesConversao.ToInt(Rst_Desdobramento.Fields("CD_CENTRO_CUSTO_VENDA").Value)
                                     End If
 
                                     ' A cost center passed by the caller beats every choice above,

@@ -69,9 +69,9 @@ Partial Public Module Procedures
                                 ' PodeSerFaturado True.
                                 Select Case NomeFormulario
                                     Case "frm_Busca_Orcamentos_Pendentes"
-                                        PodeSerFaturado = Verifica_Limite_Credito(True, CStr(frm_Busca_Orcamentos_Pendentes.dgv_Pesquisa.CurrentRow.Cells("CD_FORMA_PAGAMENTO").Value), CStr(frm_Busca_Orcamentos_Pendentes.dgv_Pesquisa.CurrentRow.Cells("CD_ENTIDADE").Value), CStr(frm_Busca_Orcamentos_Pendentes.dgv_Pesquisa.CurrentRow.Cells("VL_TOTAL_PEDIDO").Value), "TBL_ORCAMENTOS", Faturamento.OrigemPagamento.Orcamento, CStr(CodigoOrcamento), "")
+                                        PodeSerFaturado = Verifica_Limite_Credito(True, CStr(frm_Busca_Orcamentos_Pendentes.dgv_Pesquisa.CurrentRow.Cells("CD_FORMA_PAGAMENTO").Value), CStr(frm_Busca_Orcamentos_Pendentes.dgv_Pesquisa.CurrentRow.Cells("CD_ENTIDADE").Value), CStr(frm_Busca_Orcamentos_Pendentes.dgv_Pesquisa.CurrentRow.Cells("VL_TOTAL_PEDIDO").Value), "TBL_ORCAMENTOS", Mivorio.Empresarial.Entities.Faturamento.OrigemPagamento.Orcamento, CStr(CodigoOrcamento), "")
                                     Case "frm_Orcamentos_Balcao"
-                                        PodeSerFaturado = Verifica_Limite_Credito(True, frm_Orcamentos_Balcao.txt_FrPagto.Text, frm_Orcamentos_Balcao.txt_Cliente.Text, frm_Orcamentos_Balcao.ed_VlTotalNF.Text, "TBL_ORCAMENTOS", Faturamento.OrigemPagamento.Orcamento, CStr(CodigoOrcamento), "")
+                                        PodeSerFaturado = Verifica_Limite_Credito(True, frm_Orcamentos_Balcao.txt_FrPagto.Text, frm_Orcamentos_Balcao.txt_Cliente.Text, frm_Orcamentos_Balcao.ed_VlTotalNF.Text, "TBL_ORCAMENTOS", Mivorio.Empresarial.Entities.Faturamento.OrigemPagamento.Orcamento, CStr(CodigoOrcamento), "")
                                 End Select
                             End If
 

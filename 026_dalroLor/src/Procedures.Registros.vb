@@ -3,10 +3,29 @@ Imports Ninject
 
 Partial Public Module Procedures
 
-    ''' <summary>Tipo do campo passado a ComFocus/SemFocus: só a dica, sem tecla de pesquisa nem troca de cor.</summary>
+    ''' <summary>Valores de ComFocus/SemFocus com nome: decimal_normal mostra só a dica (Comando 0); nao_tem volta o fundo a branco (Tipo 1).</summary>
     Public Enum Tipo_Controle As Byte
-        nao_tem = 0
         decimal_normal = 0
+        nao_tem = 1
+    End Enum
+
+    ''' <summary>Comando de ComFocus com nome: Esquerda mostra só a dica (0).</summary>
+    Public Enum Alinhamento_Foco_nMivorio As Integer
+        Esquerda = 0
+    End Enum
+
+    ''' <summary>Tipo de SemFocus com nome: Direita_Zeros volta o fundo a branco (1).</summary>
+    Public Enum Justifica As Byte
+        Direita_Zeros = 1
+    End Enum
+
+    ''' <summary>Nome com que as rotinas deste módulo aparecem no registro de erros (Abrir_RecordSet, Trata_Erros).</summary>
+    Private Const CAMINHO_PROCEDURES As String = "Procedures"
+
+    ''' <summary>Comandos de Busca_DataHora_Servidor com nome: Datas dá dd/MM/yyyy (1), Horas dá HH:mm (2).</summary>
+    Public Enum DataHora As Byte
+        Datas = 1
+        Horas = 2
     End Enum
 
 #Region "CONTROLE DOS REGISTROS"
@@ -224,12 +243,89 @@ Partial Public Module Procedures
 
 #End Region
 
+#Region "CONEXÃO E PRAZOS"
+
+    ''' <summary>Texto de conexão ADO.NET do banco da empresa, para os serviços que abrem a própria conexão.</summary>
+    Public Function GetConnectionString() As String
+        Return ConexaoEmpresarial()
+    End Function
+
+    ''' <summary>
+    ''' Prazo do usuário para alterar lançamentos (Nr_Dias_Alterar, da configuração do usuário): com
+    ''' prazo maior que 0 e data de cadastro mais antiga que ele avisa e devolve False.
+    ''' </summary>
+    Public Function Verificar_Alterar(ByVal Data_Cadastro As String) As Boolean
+        Try
+            If Nr_Dias_Alterar <= 0 OrElse Not IsDate(Data_Cadastro) Then Return True
+
+            If DateDiff(DateInterval.Day, CDate(Data_Cadastro).Date, Busca_DataHora_Servidor(0).Date) > Nr_Dias_Alterar Then
+                MsgBox("USUÁRIO SEM PERMISSÃO PARA ALTERAR LANÇAMENTOS CADASTRADOS HÁ MAIS DE " & Nr_Dias_Alterar & " DIAS.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                Return False
+            End If
+            Return True
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, "", ex)
+            Return False
+        End Try
+    End Function
+
+#End Region
+
 #Region "STATUS"
 
-    ''' <summary>Mostra a mensagem na barra de status da tela principal e deixa a tela se redesenhar.</summary>
+    ''' <summary>Mostra a mensagem na barra de status da tela principal (Atualizar_Menu_Status).</summary>
     Public Sub AtualizarStatusProcessamento(ByVal Mensagem As String)
-        frm_Principal.st_Status.Text = Mensagem
-        Application.DoEvents()
+        Atualizar_Menu_Status(Mensagem)
+    End Sub
+
+#End Region
+
+#Region "TELAS CONFORME O RAMO DE ATIVIDADE"
+
+    ''' <summary>
+    ''' Troca nos textos da tela os termos do ramo de atividade da empresa logada (setor público:
+    ''' "Ordem de Compra" vira "Nota de Empenho" etc.): título, controles, itens de listas, menus,
+    ''' barras de ferramentas e cabeçalhos de grades. Sem adequação para o ramo nada muda.
+    ''' </summary>
+    Public Sub AlterarTelasConformeRamoAtividade(ByVal Formulario As Form)
+        Try
+            Dim Contexto = Mivorio.Empresarial.Negocios.IoC.Kernel.Get(Of Mivorio.Empresarial.BD.BancoContexto)()
+            Dim Adequacao As New Mivorio.Empresarial.Negocios.Empresas.AdequacaoRamoAtividade.AdequacaoRamoAtividadeServico(Contexto, CInt(Codigo_Empresa))
+            If Not Adequacao.ExisteAdequacao() Then Exit Sub
+
+            Formulario.Text = Adequacao.FormatarMensagemRamoAtividade(Formulario.Text)
+            Adequar_Controles_Ramo_Atividade(Formulario, Adequacao)
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, Formulario.Name, ex)
+        End Try
+    End Sub
+
+    Private Sub Adequar_Controles_Ramo_Atividade(ByVal Pai As Control, ByVal Adequacao As Mivorio.Empresarial.Negocios.Empresas.AdequacaoRamoAtividade.AdequacaoRamoAtividadeServico)
+        For Each Campo As Control In Pai.Controls
+            If TypeOf Campo Is ToolStrip Then
+                Adequar_Itens_Ramo_Atividade(CType(Campo, ToolStrip).Items, Adequacao)
+            ElseIf TypeOf Campo Is ComboBox Then
+                Dim Lista As ComboBox = CType(Campo, ComboBox)
+                For i As Integer = 0 To Lista.Items.Count - 1
+                    If TypeOf Lista.Items(i) Is String Then Lista.Items(i) = Adequacao.FormatarMensagemRamoAtividade(CStr(Lista.Items(i)))
+                Next
+            ElseIf TypeOf Campo Is DataGridView Then
+                For Each Coluna As DataGridViewColumn In CType(Campo, DataGridView).Columns
+                    Coluna.HeaderText = Adequacao.FormatarMensagemRamoAtividade(Coluna.HeaderText)
+                Next
+            ElseIf Not TypeOf Campo Is TextBoxBase Then
+                Campo.Text = Adequacao.FormatarMensagemRamoAtividade(Campo.Text)
+            End If
+            If Campo.HasChildren Then Adequar_Controles_Ramo_Atividade(Campo, Adequacao)
+        Next
+    End Sub
+
+    Private Sub Adequar_Itens_Ramo_Atividade(ByVal Itens As ToolStripItemCollection, ByVal Adequacao As Mivorio.Empresarial.Negocios.Empresas.AdequacaoRamoAtividade.AdequacaoRamoAtividadeServico)
+        For Each Item As ToolStripItem In Itens
+            Item.Text = Adequacao.FormatarMensagemRamoAtividade(Item.Text)
+            Item.ToolTipText = Adequacao.FormatarMensagemRamoAtividade(Item.ToolTipText)
+            If TypeOf Item Is ToolStripDropDownItem Then Adequar_Itens_Ramo_Atividade(CType(Item, ToolStripDropDownItem).DropDownItems, Adequacao)
+        Next
     End Sub
 
 #End Region

@@ -16,7 +16,10 @@ Friend Module Telas_Simples
         Return Barra
     End Function
 
-    ''' <summary>The panel of captioned rows, docked under the tool bar (Dock top with the given height, or filling).</summary>
+    ''' <summary>
+    ''' The panel of captioned rows, docked under the tool bar (Dock top with the given height, or
+    ''' filling). Add it after the grid and before the tool bar, so they dock bar, panel, grid.
+    ''' </summary>
     Friend Function Painel_Campos(ByVal Tela As Control, Optional ByVal Altura As Integer = 0) As TableLayoutPanel
         Dim Painel As New TableLayoutPanel With {.Name = "pnl_Campos", .ColumnCount = 2, .AutoScroll = True, .Padding = New Padding(6)}
         Painel.ColumnStyles.Add(New ColumnStyle(SizeType.Absolute, 170))
@@ -28,7 +31,6 @@ Friend Module Telas_Simples
             Painel.Dock = DockStyle.Fill
         End If
         Tela.Controls.Add(Painel)
-        Painel.BringToFront()
         Return Painel
     End Function
 

@@ -224,4 +224,11 @@ Public Module Variaveis
     Public XValidaLicencaExercito As Boolean
     Public xVerificarLimiteProdutoExercitoAntesDataVencimentoExercito As Boolean
 
+    '** Texto procurado nos rótulos da tela (Ctrl+L), grupo DIFAL da NF-e da entidade, perfil
+    '** PAF-ECF da UF e períodos contábeis fechados lidos no login
+    Public txt_Search As String = ""
+    Public Gera_Grupo_Difal_NFe As Boolean
+    Public Perfil_Requisitos_PAFECF_Por_Estado As String = ""
+    Public Lista_Fechamento_Periodo_Contabil As New List(Of Fechamento_Periodo_Contabil)
+
 End Module

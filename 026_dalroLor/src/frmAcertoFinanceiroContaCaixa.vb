@@ -1335,14 +1335,14 @@ Public Class frmAcertoFinanceiroContaCaixa
 
         Variaveis.frm_Nome = $"{Me.Name}FormaPagamento"
 
-        Call Centra_Pesquisa(Variaveis.frm_PesqPadrao, "frm_Forma_Pagamento", False, False)
+        Call Centra_Pesquisa(frm_PesqPadrao, "frm_Forma_Pagamento", False, False)
     End Sub
 
     Private Sub PesquisarTabelaContabil()
 
         Variaveis.frm_Nome = $"{Me.Name}TabelaContabil"
 
-        Call Centra_Pesquisa(Variaveis.frm_PesqTabela_Contabil, "frm_Financeiro_Baixa_Titulos_Baixa", False, False)
+        Call Centra_Pesquisa(frm_PesqTabela_Contabil, "frm_Financeiro_Baixa_Titulos_Baixa", False, False)
     End Sub
 
     Private Function ValidarDadosInformados() As Boolean

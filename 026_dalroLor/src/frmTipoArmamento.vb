@@ -411,7 +411,7 @@ Public Class frmTipoArmamento
     End Sub
 
     Private Sub txtCodigo_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtCodigo.KeyPress
-        e.KeyChar = Convert.ToChar(Mivorio.Empresarial.Utilitarios.Funcoes.Numeros(Convert.ToInt32(e.KeyChar)))
+        e.KeyChar = Convert.ToChar(Funcoes.Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
 End Class

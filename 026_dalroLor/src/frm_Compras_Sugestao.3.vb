@@ -4,6 +4,23 @@ Imports Mivorio.Empresarial.Repositorio.Materiais
 Partial Public Class frm_Compras_Sugestao
     Inherits System.Windows.Forms.Form
 
+    ' Tool bar images (indexes of frm_Principal.img_Menus, as the other screens use them).
+    Private Sub Carrega_Imagens()
+        Try
+            Me.bar_Menu.ImageList = frm_Principal.img_Menus
+            Me.btn_Pesquisar.Image = frm_Principal.img_Menus.Images(3)
+            Me.btn_Imprimir.Image = frm_Principal.img_Menus.Images(4)
+            Me.btn_Executar.Image = frm_Principal.img_Menus.Images(20)
+            Me.btn_Ajuda.Image = frm_Principal.img_Menus.Images(7)
+            Me.btn_Informacao.Image = frm_Principal.img_Menus.Images(8)
+            Me.btn_Sair.Image = frm_Principal.img_Menus.Images(9)
+            Me.btn_Todos.Image = frm_Principal.img_Menus.Images(58)
+            Me.btn_Nenhum.Image = frm_Principal.img_Menus.Images(17)
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
+        End Try
+    End Sub
+
     ''' <summary>
     ''' Permissions load first, so later steps and the close check can read TbPermissoes. Any
     ''' exception jumps to the catch and skips every step after it, leaving the branch, dates and

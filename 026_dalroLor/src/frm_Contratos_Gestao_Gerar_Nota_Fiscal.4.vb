@@ -31,6 +31,13 @@ Imports Mivorio.Empresarial.Negocios.Administrativo.Alteradores
 Partial Public Class frm_Contratos_Gestao_Gerar_Nota_Fiscal
     Inherits System.Windows.Forms.Form
 
+    ' Items of cmbOrigemServico: all, fixed, variable.
+    Private Enum ePesquisarOrigemServico
+        FixoVariavel = 0
+        Fixo = 1
+        Variavel = 2
+    End Enum
+
     ''' <summary>
     ''' Validates the filters, optionally regenerates this user's temporary contract rows (fixed and
     ''' variable values), offers to narrow them to pending readjustments, then loads the grid and
@@ -556,7 +563,7 @@ Partial Public Class frm_Contratos_Gestao_Gerar_Nota_Fiscal
             If X_Servico_Sem_Faturamento_Mes Then
                 Contratos_Sem_Faturamento_Mes()
             End If
-            Busca_Contrato_Vinculados()
+            Busca_Contrato_Vinculados(txt_Entidade.Text)
 
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Contratos."
             Application.DoEvents()

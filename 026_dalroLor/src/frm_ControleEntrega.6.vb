@@ -226,13 +226,13 @@ Partial Public Class frm_ControleEntrega
             If dgv_Pesquisa_Itens.CurrentRow.Cells("colOBS_MATERIAL").Value IsNot Nothing Then
                 ' The item observation is saved under the edited row's item code.
                 Call GravarEntrega(dgv_Pesquisa.CurrentRow.Cells("colCD_LANCAMENTO").Value, obsItem:=dgv_Pesquisa_Itens.CurrentRow.Cells("colOBS_MATERIAL").Value, cdItem:=dgv_Pesquisa_Itens.CurrentRow.Cells("colCD_ITEM").Value)
-                Call BuscarItensEntrega(dgv_Pesquisa.CurrentRow.Cells("colCD_LANCAMENTO").Value, , dgv_Pesquisa.CurrentRow.Cells("colORIGEM_LANCAMENTO").Value)
+                Call BuscarItensEntrega(dgv_Pesquisa.CurrentRow.Cells("colCD_LANCAMENTO").Value, True, dgv_Pesquisa.CurrentRow.Cells("colORIGEM_LANCAMENTO").Value)
             End If
         End If
 
         Application.DoEvents()
         ' The items are reloaded after every edit so the grid shows the stored totals.
-        Call BuscarItensEntrega(dgv_Pesquisa.CurrentRow.Cells("colCD_LANCAMENTO").Value, , dgv_Pesquisa.CurrentRow.Cells("colORIGEM_LANCAMENTO").Value)
+        Call BuscarItensEntrega(dgv_Pesquisa.CurrentRow.Cells("colCD_LANCAMENTO").Value, True, dgv_Pesquisa.CurrentRow.Cells("colORIGEM_LANCAMENTO").Value)
         dgv_Pesquisa.CurrentRow.Cells("colSTATUS_ENTREGA").Value = statusEntrega
         ColorirGrid()
         ' Moves focus to the next cell.

@@ -1,6 +1,112 @@
 Partial Public Class frm_Entidades_Funcionario_Salarios
     Inherits System.Windows.Forms.Form
 
+    ''' <summary>
+    ''' Loads the salary record CD_ID = Codigo_Pesquisado into the screen, keeping its recordset open
+    ''' for Gravar, as the dependants screen does with its own table.
+    ''' </summary>
+    Private Sub Localizar()
+        Try
+            If Codigo_Pesquisado = 0 Then Exit Sub
+            Call Type_Cast(Me)
+            frm_Principal.st_Status.Text = "Aguarde... Buscando Registro."
+            Application.DoEvents()
+            Call Loading_Inicia(False)
+
+            Dim Comando As New ADODB.Command
+            Comando.ActiveConnection = ConexaoBd.CnBanco
+            Comando.CommandText = "SELECT * FROM DBO.TBL_ENTIDADES_FUNCIONARIOS_SALARIOS WHERE (CD_ID = ?)"
+            Comando.Parameters.Append(Comando.CreateParameter("", ADODB.DataTypeEnum.adBigInt, ADODB.ParameterDirectionEnum.adParamInput, 0, CLng(Codigo_Pesquisado)))
+            Codigo_Pesquisado = 0
+
+            With TbEntidades_Dependentes
+                If .State = 1 Then .Close()
+                .Open(Comando, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockPessimistic)
+                If .RecordCount > 0 Then
+                    Dim Ler = Sub(Campo As Control, Coluna As String)
+                                  If Not IsDBNull(TbEntidades_Dependentes.Fields(Coluna).Value) Then Campo.Text = CStr(TbEntidades_Dependentes.Fields(Coluna).Value)
+                              End Sub
+                    Ler(lbl_ID, "CD_ID") : Ler(ed_Item, "CD_ITEM")
+                    Ler(txt_Funcao, "CD_FUNCAO") : Ler(txt_Departamento, "CD_DEPARTAMENTO")
+                    Ler(txt_DtAdmissao, "DT_ADMISSAO") : Ler(txt_DtDemissao, "DT_DEMISSAO") : Ler(txt_DtAlteracao, "DT_ALTERACAO")
+                    Ler(txt_OBS, "DS_OBS") : Ler(txt_VlSalario, "VL_SALARIO") : Ler(txt_Emergencia, "DS_EMERGENCIA_AVISAR")
+                    Ler(txt_Formacao_Academica, "DS_FORMACAO_ACADEMICA") : Ler(txt_OrgaoProfissional, "DS_ORGAOPROFISSIONAL")
+                    Ler(txt_Registro_Nacional, "DS_REGISTRONACIONAL") : Ler(txt_Titulo_Eleitoral, "DS_TITULO_ELEITOR")
+                    Ler(txt_Fator_RH, "DS_FATOR_RH") : Ler(txt_Tipo_Sanguineo, "DS_TIPO_SANGUINEO")
+                    Ler(txt_PIS, "DS_PIS") : Ler(txt_Banco_PIS, "DS_BANCO_PIS")
+                    Ler(txt_Zona, "DS_ZONA_ELEITORAL") : Ler(txt_Secao, "DS_SESSAO_ELEITORAL")
+                    Ler(txt_CTPS, "DS_CTPS") : Ler(txt_Serie, "DS_SERIE") : Ler(txt_UF_TitEleitor, "CD_ESTADO")
+                    Ler(txt_CargaHoraria, "NR_CARGA_HORARIA") : Ler(txt_Banco, "CD_BACEN")
+                    Ler(txt_Agencia, "NR_AGENCIA") : Ler(txt_Conta, "NR_CONTA_CORRENTE")
+                    If IsNumeric(.Fields("NR_TIPO_CONTA").Value) Then cmb_TipoConta.SelectedIndex = CInt(.Fields("NR_TIPO_CONTA").Value)
+                    If IsDate(.Fields("DT_CADASTRO").Value) Then lbl_DtCadastro.Text = .Fields("DT_CADASTRO").Value
+                    If IsDate(.Fields("DT_ATUALIZACAO").Value) Then lbl_DtAtualizacao.Text = .Fields("DT_ATUALIZACAO").Value
+                End If
+            End With
+
+            If Me.ActiveControl IsNot Nothing Then txt_DescCampo = Me.ActiveControl.Text
+            Call Carrega_Totais_Itens()
+            Call Controla_Botoes(4)
+            frm_Principal.st_Status.Text = "Pronto."
+        Catch Ex As Exception
+            Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+        Finally
+            Call Loading_Fim(False)
+        End Try
+    End Sub
+
+    ''' <summary>Clears the screen for a new record: 0 from the buttons (offers to save an edit), 2 after a delete (closes the recordset).</summary>
+    Private Sub Novo(ByVal Comando As Byte)
+        Try
+            st_Status.Text = "Aguarde... Adicionando Novo Registro."
+            Application.DoEvents()
+            If Comando = 0 Then
+                If btn_Novo.Enabled = False Then Exit Sub
+                If btn_Editar.Enabled = False Then
+                    If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then Call Gravar(0)
+                End If
+            End If
+            If Comando = 2 Then
+                If TbEntidades_Dependentes.State = 1 Then TbEntidades_Dependentes.Close()
+            End If
+            Call Type_Cast(Me)
+            Call Controla_Botoes(1)
+            st_Status.Text = "Pronto."
+        Catch Ex As Exception
+            Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+        End Try
+    End Sub
+
+    ''' <summary>Lists the employee's salary records (SEL_ENTIDADES_FUNCIONARIOS_SALARIOS) in the grid, keeping the current row selected.</summary>
+    Private Sub Carrega_Totais_Itens()
+        Try
+            st_Status.Text = "Aguarde... Pesquisando Itens."
+            Application.DoEvents()
+            dgv_Detalhamento.DataSource = Tabela_Recordset(Executar_Consulta("SELECT * FROM DBO.SEL_ENTIDADES_FUNCIONARIOS_SALARIOS WHERE (CD_ENTIDADE = ?) ORDER BY CD_ITEM", CLng(Val(ed_Entidade.Text))))
+            If Linha_Atual > 0 AndAlso Linha_Atual < dgv_Detalhamento.Rows.Count Then
+                dgv_Detalhamento.Rows(0).Selected = False
+                dgv_Detalhamento.Rows(Linha_Atual).Selected = True
+            End If
+            st_Status.Text = "Pronto."
+        Catch Ex As Exception
+            Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+        End Try
+    End Sub
+
+    ''' <summary>After a delete, numbers the employee's remaining records 1, 2, 3... again (CD_ITEM).</summary>
+    Private Sub Atualiza_Item()
+        Try
+            Dim Itens = Tabela_Recordset(Executar_Consulta("SELECT CD_ITEM FROM DBO.TBL_ENTIDADES_FUNCIONARIOS_SALARIOS WHERE (CD_ENTIDADE = ?) ORDER BY CD_ITEM", CLng(Val(ed_Entidade.Text))))
+            Dim Item As Long = 1
+            For Each Linha As DataRow In Itens.Rows
+                Executar_Consulta("UPDATE DBO.TBL_ENTIDADES_FUNCIONARIOS_SALARIOS SET CD_ITEM = ? WHERE (CD_ENTIDADE = ?) AND (CD_ITEM = ?)", Item, CLng(Val(ed_Entidade.Text)), CLng(Linha("CD_ITEM")))
+                Item += 1
+            Next
+        Catch Ex As Exception
+            Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+        End Try
+    End Sub
+
     Private Sub Gravar(ByVal Comando As Byte)
         Try
             If btn_Salvar.Enabled = False Then Exit Sub

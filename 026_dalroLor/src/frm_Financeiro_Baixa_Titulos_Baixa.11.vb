@@ -575,7 +575,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa
 
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Cotação Moeda."
             Application.DoEvents()
-            If txt_Moeda.Text <> "" Then BuscarCotacaoMoeda()
+            If txt_Moeda.Text <> "" Then BuscarCotacaoMoeda(txt_Moeda.Text)
 
             Dim Evento As New System.ComponentModel.CancelEventArgs
             If IsNumeric(txt_FrPagto.Text) Then Call txt_FrPagto_Validating(Me, Evento)

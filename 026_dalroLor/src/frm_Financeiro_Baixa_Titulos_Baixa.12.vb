@@ -253,7 +253,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa
             If txt_Moeda.Text = Variaveis.txt_DescCampo Then Exit Sub
 
             ' The quote lookup runs before the numeric check, so it also sees non-numeric codes.
-            Call BuscarCotacaoMoeda()
+            Call BuscarCotacaoMoeda(txt_Moeda.Text)
 
             If IsNumeric(txt_Moeda.Text) = True Then
 

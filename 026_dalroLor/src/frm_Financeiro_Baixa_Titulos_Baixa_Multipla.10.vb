@@ -139,7 +139,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
                     If registrosIdentifacao.Contains(".") Then
                         sql.Append($"NR_CPFCNPJ = '{Replace(registrosIdentifacao, "'", "''")}'")
                     Else
-                        sql.Append($"NR_CPFCNPJ = '{Replace(Global.Mivorio.Empresarial.Utilitarios.Funcoes.Formata_RegistroInternacional(registrosIdentifacao), "'", "''")}' OR ")
+                        sql.Append($"NR_CPFCNPJ = '{Replace(Funcoes.Formata_RegistroInternacional(registrosIdentifacao), "'", "''")}' OR ")
                         sql.Append($"NR_CPFCNPJ = '{Replace(registrosIdentifacao, "'", "''")}'")
                     End If
 

@@ -6,6 +6,82 @@ Imports Mivorio.Empresarial.Negocios.Faturamento
 Partial Public Class frm_Financeiro_Cheques_Emitidos
     Inherits System.Windows.Forms.Form
 
+    ''' <summary>
+    ''' Loads the issued cheque CD_LANCAMENTO = Codigo_Pesquisado into the screen (the fields Gravar
+    ''' writes), keeping its recordset open for Gravar; the payee's name comes from
+    ''' SEL_FINANCEIRO_CHEQUES_EMITIDOS.
+    ''' </summary>
+    Private Sub Localizar()
+        Try
+            If Codigo_Pesquisado = 0 Then Exit Sub
+            Type_Cast(Me)
+            frm_Principal.st_Status.Text = "Aguarde... Buscando Registro."
+            Application.DoEvents()
+            Loading_Inicia(False)
+            Dim Codigo As Long = CLng(Codigo_Pesquisado)
+            Codigo_Pesquisado = 0
+
+            Dim Comando As New ADODB.Command
+            Comando.ActiveConnection = ConexaoBd.CnBanco
+            Comando.CommandText = "SELECT * FROM DBO.TBL_FINANCEIRO_CHEQUES_EMITIDOS WHERE (CD_LANCAMENTO = ?)"
+            Comando.Parameters.Append(Comando.CreateParameter("", ADODB.DataTypeEnum.adBigInt, ADODB.ParameterDirectionEnum.adParamInput, 0, Codigo))
+            With TbChequeEmitidos
+                If .State = ObjectStateEnum.adStateOpen Then .Close()
+                .Open(Comando, , CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockPessimistic)
+                If .RecordCount <= 0 Then Exit Sub
+                Dim Ler = Sub(Campo As Control, Coluna As String)
+                              If Not IsDBNull(TbChequeEmitidos.Fields(Coluna).Value) Then Campo.Text = CStr(TbChequeEmitidos.Fields(Coluna).Value)
+                          End Sub
+                Ler(txt_Codigo, "CD_LANCAMENTO") : Ler(lbl_Cod, "CD_LANCAMENTO")
+                Ler(txt_Entidade, "CD_ENTIDADE") : Ler(txt_Filial, "CD_FILIAL")
+                Ler(txt_Conta_Corrente, "CD_CONTA_CORRENTE") : Ler(txt_Conta_Corrente_Transferencia, "CD_CONTA_CORRENTE_TRANSFERENCIA")
+                Ler(txt_Historico, "CD_HISTORICO") : Ler(txt_DtBomPara, "DT_BOMPARA") : Ler(txt_DtBaixa, "DT_BAIXA")
+                Ler(txt_DtLancamento, "DT_EMISSAO") : Ler(txt_Nominal, "DS_NOMINAL") : Ler(txt_Utilizacao, "DS_UTILIZACAO")
+                Ler(lbl_ValorExtenso, "DS_VALOR_EXTENSO") : Ler(txt_Documento, "NR_DOCUMENTO") : Ler(txt_OBS, "DS_OBS")
+                Ler(txt_VlCheque, "VL_CHEQUE")
+                If IsNumeric(.Fields("X_BAIXADO").Value) Then cmb_Baixado.SelectedIndex = Convert.ToInt32(.Fields("X_BAIXADO").Value)
+                If IsDate(.Fields("DT_CADASTRO").Value) Then lbl_DtCadastro.Text = .Fields("DT_CADASTRO").Value
+                If IsDate(.Fields("DT_ATUALIZACAO").Value) Then lbl_DtAtualizacao.Text = .Fields("DT_ATUALIZACAO").Value
+            End With
+
+            frm_Principal.st_Status.Text = "Aguarde... Atualizando Relacionamentos."
+            Application.DoEvents()
+            Dim Nome = Executar_Consulta("SELECT DS_ENTIDADE FROM DBO.SEL_FINANCEIRO_CHEQUES_EMITIDOS WHERE (CD_LANCAMENTO = ?)", Codigo)
+            If Not Nome.EOF AndAlso Not IsDBNull(Nome.Fields("DS_ENTIDADE").Value) Then lbl_Entidade.Text = Nome.Fields("DS_ENTIDADE").Value
+            Nome.Close()
+
+            If ActiveControl IsNot Nothing Then txt_DescCampo = ActiveControl.Text
+            Controla_Botoes(4)
+            frm_Principal.st_Status.Text = "Pronto."
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
+        Finally
+            Loading_Fim(False)
+        End Try
+    End Sub
+
+    ''' <summary>Clears the screen for a new cheque: 0 from the buttons (offers to save an edit), 2 after a delete (closes the recordset).</summary>
+    Private Sub Novo(ByVal Comando As Byte)
+        Try
+            frm_Principal.st_Status.Text = "Aguarde... Adicionando Novo Registro."
+            Application.DoEvents()
+            If Comando = 0 Then
+                If btn_Novo.Enabled = False Then Exit Sub
+                If btn_Editar.Enabled = False Then
+                    If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then Gravar(0)
+                End If
+            End If
+            If Comando = 2 Then
+                If TbChequeEmitidos.State = ObjectStateEnum.adStateOpen Then TbChequeEmitidos.Close()
+            End If
+            Type_Cast(Me)
+            Controla_Botoes(1)
+            frm_Principal.st_Status.Text = "Pronto."
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
+        End Try
+    End Sub
+
 #Region "DECLARAÇÕES"
 
 #End Region

@@ -208,7 +208,7 @@ Partial Public Class frm_Importar_Lancamentos
     Private Function ObterCodigoIntermediador(codigoLancamento As String, Optional intermediadorPagador As Boolean = False) As String
         Try
 
-            Dim notaFaturamento As Pedido = _repositorioFaturamento.ObterPedido(codigoLancamento)
+            Dim notaFaturamento As Mivorio.Empresarial.Entities.Pedido = _repositorioFaturamento.ObterPedido(codigoLancamento)
 
             ' Depending on the flag, the payment intermediary or the intermediary entity is
             ' returned. Only positive codes count, and otherwise the result is 0.

@@ -5,6 +5,16 @@ Imports Mivorio.Empresarial.IntegracaoTalroLix.ComunicacaoBigBag
 Partial Public Class frm_Importar_NFCom
     Inherits System.Windows.Forms.Form
 
+    ' Tool bar images, as in the NFS-e import screen (indexes of frm_Principal.img_Menus).
+    Private Sub CarregarImagemBotoes()
+        bar_Menu.ImageList = frm_Principal.img_Menus
+        btn_Executar.Image = frm_Principal.img_Menus.Images(3)
+        btn_Ajuda.Image = frm_Principal.img_Menus.Images(7)
+        btn_Informacao.Image = frm_Principal.img_Menus.Images(8)
+        btn_Sair.Image = frm_Principal.img_Menus.Images(9)
+        btn_Importar.Image = frm_Principal.img_Menus.Images(20)
+    End Sub
+
     Private Sub frm_Importar_NFCom_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         Procedures.Libera_Form(Me)
     End Sub

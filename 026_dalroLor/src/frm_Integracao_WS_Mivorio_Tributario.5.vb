@@ -12,6 +12,8 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
 
     Private Const MSG_CAMPO_VAZIO As String = "Campo Obrigatório"
     Private Const MSG_DATA_INVALIDA As String = "Data Inválida!"
+    Private Const MSG_ERRO_PROVIDER As String = "Existem Campos que ainda não Foram Válidados. Favor Corrigir!"
+    Private Const TITULO_TELA As String = "Integração WS Mivorio Tributário"
 
     ''' <summary>
     ''' Asks for confirmation, checks the screen fields, then runs each outgoing "other notes"

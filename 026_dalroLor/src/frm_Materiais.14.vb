@@ -51,7 +51,7 @@ Partial Public Class frm_Materiais
         ' hoje - 02/10/2015 ENTROU NO DIA 02/04/2014
         ' So Permite digitar numeros
         '-----------------------------------------------------------------------
-        e.KeyChar = Convert.ToChar(Mivorio.Empresarial.Utilitarios.Funcoes.NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
+        e.KeyChar = Convert.ToChar(Funcoes.NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
     Private Sub txt_PrICMS_DUF_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_PrICMS_DUF.LostFocus
@@ -115,7 +115,7 @@ Partial Public Class frm_Materiais
         ' hoje - 02/10/2015 ENTROU NO DIA 02/04/2014
         ' So Permite digitar numeros
         '-----------------------------------------------------------------------
-        e.KeyChar = Convert.ToChar(Mivorio.Empresarial.Utilitarios.Funcoes.NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
+        e.KeyChar = Convert.ToChar(Funcoes.NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
     '================================================================================================================================================================================
@@ -158,7 +158,7 @@ Partial Public Class frm_Materiais
         ' hoje - 02/10/2015 ENTROU NO DIA 02/04/2014
         ' So Permite digitar numeros
         '-----------------------------------------------------------------------
-        e.KeyChar = Convert.ToChar(Mivorio.Empresarial.Utilitarios.Funcoes.NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
+        e.KeyChar = Convert.ToChar(Funcoes.NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
     '================================================================================================================================================================================
@@ -201,7 +201,7 @@ Partial Public Class frm_Materiais
         ' hoje - 02/10/2015 ENTROU NO DIA 02/04/2014
         ' So Permite digitar numeros
         '-----------------------------------------------------------------------
-        e.KeyChar = Convert.ToChar(Mivorio.Empresarial.Utilitarios.Funcoes.NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
+        e.KeyChar = Convert.ToChar(Funcoes.NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
     '================================================================================================================================================================================
@@ -299,7 +299,7 @@ Partial Public Class frm_Materiais
         ' hoje - 02/10/2015 ENTROU NO DIA 02/04/2014
         ' So Permite digitar numeros
         '-----------------------------------------------------------------------
-        e.KeyChar = Convert.ToChar(Mivorio.Empresarial.Utilitarios.Funcoes.NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
+        e.KeyChar = Convert.ToChar(Funcoes.NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
     '================================================================================================================================================================================
@@ -354,7 +354,7 @@ Partial Public Class frm_Materiais
         ' hoje - 02/10/2015 ENTROU NO DIA 02/04/2014
         ' So Permite digitar numeros
         '-----------------------------------------------------------------------
-        e.KeyChar = Convert.ToChar(Mivorio.Empresarial.Utilitarios.Funcoes.NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
+        e.KeyChar = Convert.ToChar(Funcoes.NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
     '================================================================================================================================================================================
@@ -397,7 +397,7 @@ Partial Public Class frm_Materiais
         ' hoje - 02/10/2015 ENTROU NO DIA 02/04/2014
         ' So Permite digitar numeros
         '-----------------------------------------------------------------------
-        e.KeyChar = Convert.ToChar(Mivorio.Empresarial.Utilitarios.Funcoes.NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
+        e.KeyChar = Convert.ToChar(Funcoes.NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
     '================================================================================================================================================================================
@@ -440,7 +440,7 @@ Partial Public Class frm_Materiais
         ' hoje - 02/10/2015 ENTROU NO DIA 02/04/2014
         ' So Permite digitar numeros
         '-----------------------------------------------------------------------
-        e.KeyChar = Convert.ToChar(Mivorio.Empresarial.Utilitarios.Funcoes.NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
+        e.KeyChar = Convert.ToChar(Funcoes.NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
     '================================================================================================================================================================================
@@ -483,7 +483,7 @@ Partial Public Class frm_Materiais
         ' hoje - 02/10/2015 ENTROU NO DIA 02/04/2014
         ' So Permite digitar numeros
         '-----------------------------------------------------------------------
-        e.KeyChar = Convert.ToChar(Mivorio.Empresarial.Utilitarios.Funcoes.NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
+        e.KeyChar = Convert.ToChar(Funcoes.NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
     '================================================================================================================================================================================
@@ -671,7 +671,7 @@ Partial Public Class frm_Materiais
         ' hoje - 02/10/2015 ENTROU NO DIA 02/04/2014
         ' So Permite digitar numeros
         '-----------------------------------------------------------------------
-        e.KeyChar = Convert.ToChar(Mivorio.Empresarial.Utilitarios.Funcoes.Numeros(Convert.ToInt32(e.KeyChar)))
+        e.KeyChar = Convert.ToChar(Funcoes.Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
     '================================================================================================================================================================================
@@ -920,7 +920,7 @@ Partial Public Class frm_Materiais
         ' hoje - 02/10/2015 ENTROU NO DIA 02/04/2014
         ' So Permite digitar numeros
         '-----------------------------------------------------------------------
-        e.KeyChar = Convert.ToChar(Mivorio.Empresarial.Utilitarios.Funcoes.NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
+        e.KeyChar = Convert.ToChar(Funcoes.NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
     Private Sub txt_II_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_II.LostFocus

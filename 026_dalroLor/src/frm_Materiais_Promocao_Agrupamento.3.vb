@@ -9,6 +9,23 @@ Imports System.ComponentModel
 Partial Public Class frm_Materiais_Promocao_Agrupamento
     Inherits System.Windows.Forms.Form
 
+    ' Tool bar images (indexes of frm_Principal.img_Menus, as the other screens use them).
+    Private Sub Carrega_Imagens()
+        Try
+            Me.bar_Menu.ImageList = frm_Principal.img_Menus
+            Me.btn_Pesquisar.Image = frm_Principal.img_Menus.Images(3)
+            Me.btn_Ajuda.Image = frm_Principal.img_Menus.Images(7)
+            Me.btn_Informacao.Image = frm_Principal.img_Menus.Images(8)
+            Me.btn_Sair.Image = frm_Principal.img_Menus.Images(9)
+            Me.btn_Executar.Image = frm_Principal.img_Menus.Images(20)
+            Me.btn_Nenhum.Image = frm_Principal.img_Menus.Images(17)
+            Me.btn_Todos.Image = frm_Principal.img_Menus.Images(58)
+            Me.btn_Limpar.Image = frm_Principal.img_Menus.Images(23)
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
+        End Try
+    End Sub
+
     Private Sub btn_Pesquisar_Click(sender As Object, e As EventArgs) Handles btn_Pesquisar.Click
         Try
             SendKeys.Send("{" & Funcoes.Busca_Descricao_Tecla(Variaveis.Cd_Pesquisar) & "}")

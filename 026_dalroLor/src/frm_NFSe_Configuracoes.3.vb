@@ -16,6 +16,26 @@ Imports Mivorio.Empresarial.Utilitarios.Enums.Faturamento
 Partial Public Class frm_NFSe_Configuracoes
     Inherits Form
 
+    ' Tool bar images (indexes of frm_Principal.img_Menus, as the other screens use them).
+    Private Sub Carrega_Imagens()
+        Try
+            Me.bar_Menu.ImageList = frm_Principal.img_Menus
+            Me.btn_Novo.Image = frm_Principal.img_Menus.Images(0)
+            Me.btn_Editar.Image = frm_Principal.img_Menus.Images(1)
+            Me.btn_Excluir.Image = frm_Principal.img_Menus.Images(2)
+            Me.btn_Pesquisar.Image = frm_Principal.img_Menus.Images(3)
+            Me.btn_Imprimir.Image = frm_Principal.img_Menus.Images(4)
+            Me.btn_Salvar.Image = frm_Principal.img_Menus.Images(5)
+            Me.btn_Cancelar.Image = frm_Principal.img_Menus.Images(6)
+            Me.btn_Ajuda.Image = frm_Principal.img_Menus.Images(7)
+            Me.btn_Informacao.Image = frm_Principal.img_Menus.Images(8)
+            Me.btn_Sair.Image = frm_Principal.img_Menus.Images(9)
+            Me.btn_Historico_Alteracoes.Image = frm_Principal.img_Menus.Images(96)
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
+        End Try
+    End Sub
+
     Private Sub btn_Sair_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btn_Sair.Click
         Try
             ' The exit goes through the key mapped to Cd_Sair. The braces are SendKeys syntax

@@ -4,6 +4,20 @@ Imports ADODB
 Partial Public Class frm_NFSe_WebServices
     Inherits System.Windows.Forms.Form
 
+    ' Tool bar images (indexes of frm_Principal.img_Menus, as the other screens use them).
+    Private Sub Carrega_Imagens()
+        Try
+            Me.bar_Menu.ImageList = frm_Principal.img_Menus
+            Me.btn_Novo.Image = frm_Principal.img_Menus.Images(0)
+            Me.btn_Editar.Image = frm_Principal.img_Menus.Images(1)
+            Me.btn_Excluir.Image = frm_Principal.img_Menus.Images(2)
+            Me.btn_Salvar.Image = frm_Principal.img_Menus.Images(5)
+            Me.btn_Cancelar.Image = frm_Principal.img_Menus.Images(6)
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
+        End Try
+    End Sub
+
     Friend WithEvents bar_Menu As System.Windows.Forms.ToolStrip
 
     Dim cdRaisMunicipio As Integer

@@ -238,7 +238,7 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
 
                 ' This branch runs only when dadosIntegracao is set and flags automatic
                 ' integration. A Nothing dadosIntegracao skips sending and returns empty text.
-                Dim nota As NotaFiscal = _notaVendaRepositorio.ObterNotaVenda(codigoLancamento)
+                Dim nota As Mivorio.Empresarial.BD.Tabelas.NotaFiscal = _notaVendaRepositorio.ObterNotaVenda(codigoLancamento)
                 sb = EnviarDocumentosEdoc(codigoLancamento, codigoCliente, dadosIntegracao, nota.DataEmissao.Value, nota.NumeroDocumento)
 
             End If

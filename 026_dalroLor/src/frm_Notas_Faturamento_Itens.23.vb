@@ -5,6 +5,44 @@ Partial Public Class frm_Notas_Faturamento_Itens
     Inherits Form
 
     ''' <summary>
+    ''' The stock nature (CME) of the product in txt_Produto, as the counter-order screen finds it:
+    ''' the company's product setting, then the product, its sub-group and the branch, taking the
+    ''' in-state code (DUF) when the client is in the branch's state and the out-of-state one (FUF)
+    ''' otherwise; an empty txt_CME takes it. "" when none is set.
+    ''' </summary>
+    Private Function Busca_Natureza() As String
+        Try
+            Dim _codProduto = txt_Produto.Text
+            If Not IsNumeric(_codProduto) Then Return ""
+            Dim Mesma_UF As Boolean = Verifica_UF_Filial_Entidade(Codigo_Filial, CInt(frm_Notas_Faturamento.txt_Cliente.Text))
+            For Each X_SQL As String In New String() {
+                "SELECT CD_CME_DUF, CD_CME_FUF FROM DBO.SEL_MATERIAIS_CME_EMPRESA WHERE CD_MATERIAL = " & _codProduto & " AND CD_EMPRESA = " & Codigo_Empresa,
+                "SELECT CD_CME_DUF, CD_CME_FUF FROM DBO.TBL_MATERIAIS WHERE CD_MATERIAL = " & _codProduto & "",
+                "SELECT dbo.TBL_MATERIAIS.CD_MATERIAL, dbo.TBL_MATERIAIS_SUBGRUPO.CD_CME_DUF, dbo.TBL_MATERIAIS_SUBGRUPO.CD_CME_FUF FROM dbo.TBL_MATERIAIS INNER JOIN dbo.TBL_MATERIAIS_SUBGRUPO ON dbo.TBL_MATERIAIS.CD_SUBGRUPO = dbo.TBL_MATERIAIS_SUBGRUPO.CD_SUBGRUPO WHERE dbo.TBL_MATERIAIS.CD_MATERIAL = " & _codProduto & "",
+                "SELECT CD_CME_DUF, CD_CME_FUF FROM DBO.TBL_EMPRESAS_FILIAIS WHERE CD_FILIAL = " & Codigo_Filial & ""}
+                Dim X_Recordset As New ADODB.Recordset
+                X_Recordset.ActiveConnection = CnBanco
+                X_Recordset.CursorLocation = ADODB.CursorLocationEnum.adUseClientBatch
+                Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, X_Recordset, X_SQL)
+                Dim X_Natureza As String = ""
+                If X_Recordset.RecordCount > 0 Then
+                    Dim Valor = X_Recordset.Fields(If(Mesma_UF, "CD_CME_DUF", "CD_CME_FUF")).Value
+                    If IsNumeric(Valor) Then X_Natureza = CStr(Valor)
+                End If
+                X_Recordset.Close()
+                If IsNumeric(X_Natureza) Then
+                    If String.IsNullOrWhiteSpace(txt_CME.Text) Then txt_CME.Text = X_Natureza
+                    Return X_Natureza
+                End If
+            Next
+            Return ""
+        Catch ex As Exception
+            Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+            Return ""
+        End Try
+    End Function
+
+    ''' <summary>
     ''' Rebuilds the invoice's product withholding total from all of its items and rewrites each
     ''' item's IRRF value along the way.
     ''' </summary>

@@ -202,7 +202,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
             If Not IsNumeric(txt_FrPagto.Text) Then Exit Sub
             If Variaveis.X_Contabilizar = False Then Exit Sub
 
-            Dim processoContabil As jalneMex.Contabilizacao.Contabilizacao = New jalneMex.Contabilizacao.Contabilizacao(CnBanco, jalneMex.Contabilizacao.OrigemContabilizacao.NotasFaturamento, Mivorio.Empresarial.Utilitarios.Funcoes.ToInteger(lbl_Cod.Text, 0))
+            Dim processoContabil As jalneMex.Contabilizacao.Contabilizacao = New jalneMex.Contabilizacao.Contabilizacao(CnBanco, jalneMex.Contabilizacao.OrigemContabilizacao.NotasFaturamento, Funcoes.ToInteger(lbl_Cod.Text, 0))
             processoContabil.ProcessarLancamento()
 
             frm_Principal.st_Status.Text = "Contabilização Efetuada Com Sucesso."

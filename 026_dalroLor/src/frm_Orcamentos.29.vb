@@ -154,7 +154,7 @@ Partial Public Class frm_Orcamentos
         orcamento.ValorServicos = ed_VlServicos.Text
         orcamento.CodigoEmpresa = Codigo_Empresa
         orcamento.CodigoFilial = Codigo_Filial
-        orcamento.CodigoStatusSituacao = Mivorio.Empresarial.Utilitarios.Funcoes.ToInteger(txt_Status_Situacao.Text, 0)
+        orcamento.CodigoStatusSituacao = Funcoes.ToInteger(txt_Status_Situacao.Text, 0)
         orcamento.CodigoFormaPagamento = Convert.ToInt32(txt_FrPagto.Text)
         orcamento.Codigo = If(IsNumeric(txt_Codigo.Text), Convert.ToInt32(txt_Codigo.Text), 0)
 

@@ -18,6 +18,10 @@ Imports Ninject
 Partial Public Class frm_Orcamentos_Servicos
     Inherits Form
 
+    ' Payment-method index and its calculation method, from Get_Indice_FrPagto.
+    Private Pr_Indice_Forma_Pagamento As String = ""
+    Private Nr_Metodo_Calculo_Indice_Forma_Pagamento As String = ""
+
     ' Minimum measures of the service read with the product; below them the item is charged at the minimum.
     Public Nr_Largura_Minima_Produto As String = "0"
     Public Nr_Altura_Minima_Produto As String = "0"

@@ -4,6 +4,105 @@ Imports Mivorio.Empresarial.Utilitarios.Enums.Faturamento
 Partial Public Class frm_Outras_Notas_Servicos
     Inherits System.Windows.Forms.Form
 
+    ''' <summary>
+    ''' Buttons and fields by the user's rights: 1 new service item, 3 editing, 4 record shown (the
+    ''' change log is written when a shown record was edited), as the other item screens do.
+    ''' </summary>
+    Private Sub Controla_Botoes(ByVal Comando As Byte)
+        Try
+            st_Status.Text = "Aguarde... Configurando Menu."
+            Application.DoEvents()
+            If TbPermissoes.Fields("X_INCLUIR").Value = False And TbPermissoes.Fields("X_EXCLUIR").Value = False And TbPermissoes.Fields("X_ALTERAR").Value = False Then
+                Habilita_Campo(2, Me)
+                btn_Novo.Enabled = False
+                btn_Salvar.Enabled = False
+                btn_Editar.Enabled = False
+                btn_Excluir.Enabled = False
+            Else
+                Select Case Comando
+                    Case 1
+                        Habilita_Campo(If(TbPermissoes.Fields("X_INCLUIR").Value = True, 1, 2), Me)
+                        btn_Salvar.Enabled = (TbPermissoes.Fields("X_INCLUIR").Value = True)
+                        btn_Excluir.Enabled = btn_Salvar.Enabled
+                        ReDim Vetor_Dados_Atual(0)
+                        ReDim Vetor_Dados_Anterior(0)
+                        btn_Novo.Enabled = False
+                        btn_Editar.Enabled = False
+                        btn_Cancelar.Enabled = True
+                        If txt_Servico.Enabled Then txt_Servico.Focus()
+                        Call Formata_Campos()
+                        Call Carrega_Dados_Cabecalho()
+                        frm_Principal.ErrorProvider.Clear()
+                    Case 3
+                        If TbPermissoes.Fields("X_ALTERAR").Value = True Then
+                            Habilita_Campo(1, Me)
+                            btn_Salvar.Enabled = True
+                            btn_Editar.Enabled = False
+                            btn_Excluir.Enabled = (TbPermissoes.Fields("X_EXCLUIR").Value = True)
+                            btn_Cancelar.Enabled = True
+                        End If
+                    Case 4
+                        Habilita_Campo(2, Me)
+                        btn_Novo.Enabled = (TbPermissoes.Fields("X_INCLUIR").Value = True)
+                        btn_Salvar.Enabled = False
+                        btn_Editar.Enabled = (TbPermissoes.Fields("X_ALTERAR").Value = True)
+                        btn_Excluir.Enabled = False
+                        btn_Cancelar.Enabled = False
+                        frm_Principal.ErrorProvider.Clear()
+                        Vetor_Dados_Atual = Carrega_Vetor_Dados_Tela(Me)
+                        If Vetor_Dados_Anterior.Length > 1 Then Grava_Vetor_Dados_Tela(Me, "TBL_NOTAS_EMITIDAS_SERVICOS", lbl_ID.Text, Vetor_Dados_Atual, Vetor_Dados_Anterior)
+                        Vetor_Dados_Anterior = Vetor_Dados_Atual
+                End Select
+            End If
+            st_Status.Text = "Pronto."
+        Catch Ex As Exception
+            Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+        End Try
+    End Sub
+
+    ''' <summary>Clears the screen for a new item: 0 from the buttons (offers to save an edit), 2 after a delete (closes the recordset).</summary>
+    Private Sub Novo(ByVal Comando As Byte)
+        Try
+            st_Status.Text = "Aguarde... Adicionando Novo Registro."
+            Application.DoEvents()
+            If Comando = 0 Then
+                If btn_Novo.Enabled = False Then Exit Sub
+                If btn_Editar.Enabled = False Then
+                    If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then Call Gravar(0)
+                End If
+            End If
+            If Comando = 2 Then
+                If TbNotaEmitidaServicos.State = 1 Then TbNotaEmitidaServicos.Close()
+            End If
+            Call Type_Cast(Me)
+            Call Formata_Campos()
+            Call Controla_Botoes(1)
+            st_Status.Text = "Pronto."
+        Catch Ex As Exception
+            Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+        End Try
+    End Sub
+
+    ' Tool bar images (indexes of frm_Principal.img_Menus, as the other screens use them).
+    Private Sub Carrega_Imagens()
+        Try
+            Me.bar_Menu.ImageList = frm_Principal.img_Menus
+            Me.btn_Novo.Image = frm_Principal.img_Menus.Images(0)
+            Me.btn_Editar.Image = frm_Principal.img_Menus.Images(1)
+            Me.btn_Excluir.Image = frm_Principal.img_Menus.Images(2)
+            Me.btn_Imprimir.Image = frm_Principal.img_Menus.Images(4)
+            Me.btn_Salvar.Image = frm_Principal.img_Menus.Images(5)
+            Me.btn_Cancelar.Image = frm_Principal.img_Menus.Images(6)
+            Me.btn_Ajuda.Image = frm_Principal.img_Menus.Images(7)
+            Me.btn_Informacao.Image = frm_Principal.img_Menus.Images(8)
+            Me.btn_Sair.Image = frm_Principal.img_Menus.Images(9)
+            Me.btn_Serie.Image = frm_Principal.img_Menus.Images(10)
+            Me.btn_Historico_Alteracoes.Image = frm_Principal.img_Menus.Images(96)
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
+        End Try
+    End Sub
+
     Private Sub Carrega_Totais_Itens()
 
         Try

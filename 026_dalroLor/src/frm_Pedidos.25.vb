@@ -166,7 +166,7 @@ Partial Public Class frm_Pedidos
 		Try
 			' The configured search key opens the same lookup as the button, including its carrier
 			' check.
-			If Mivorio.Empresarial.Utilitarios.Variaveis.Cd_Campo_Pesq = e.KeyCode Then
+			If Variaveis.Cd_Campo_Pesq = e.KeyCode Then
 				Call btn_Veiculo_Click(sender, e)
 			End If
 		Catch excpt As Exception

@@ -31,7 +31,7 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
 
             Dim _Rst As ADODB.Recordset = New ADODB.Recordset
             With _Rst
-                .ActiveConnection = BD.ConexaoBD.CnBanco
+                .ActiveConnection = ConexaoBd.CnBanco
                 ' A client-side cursor makes RecordCount return the real row count. With a server
                 ' cursor ADO may report -1 and the loop below would be skipped.
                 .CursorLocation = CursorLocationEnum.adUseClient
@@ -307,7 +307,7 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
             Dim _SQL As String = ""
 
             With _Rst_Serie
-                .ActiveConnection = BD.ConexaoBD.CnBanco
+                .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
             End With
 
@@ -366,7 +366,7 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
 
             Dim _Rst As ADODB.Recordset = New ADODB.Recordset
             With _Rst
-                .ActiveConnection = BD.ConexaoBD.CnBanco
+                .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
             End With
 

@@ -3,6 +3,19 @@ Imports System.Reflection
 Partial Public Class frm_PesqCME
     Inherits System.Windows.Forms.Form
 
+    Private Sub Carrega_Imagens()
+        Try
+            Me.Nav_Bar.ImageList = frm_Principal.img_Menus
+            Me.btn_Pesquisar.Image = frm_Principal.img_Menus.Images.Item(3)
+            Me.btn_Ajuda.Image = frm_Principal.img_Menus.Images.Item(7)
+            Me.btn_MultiSelecao.Image = frm_Principal.img_Menus.Images.Item(11)
+            Me.btn_Informacao.Image = frm_Principal.img_Menus.Images.Item(8)
+            Me.btn_Sair.Image = frm_Principal.img_Menus.Images.Item(9)
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
+        End Try
+    End Sub
+
     Private Sub Selecionar_Relatorios()
         Try
             ' SELECIONA DADOS NO FORM QUE CHAMOU

@@ -1,4 +1,3 @@
-<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Class frm_PesqFilial
 
     ' Search filters (field, method, text) with the tool bar on top, the result grid below and the status bar at the bottom.

@@ -1,6 +1,21 @@
 Partial Public Class frm_PesqMateriais_Gravar_Itens
     Inherits System.Windows.Forms.Form
 
+    ' Tool bar images (indexes of frm_Principal.img_Menus, as the other screens use them).
+    Private Sub Carrega_Imagens()
+        Try
+            Me.Nav_Bar.ImageList = frm_Principal.img_Menus
+            Me.btn_Ajuda.Image = frm_Principal.img_Menus.Images(7)
+            Me.btn_MultiSelecao.Image = frm_Principal.img_Menus.Images(11)
+            Me.btn_Sair.Image = frm_Principal.img_Menus.Images(9)
+            Me.btn_Informacao.Image = frm_Principal.img_Menus.Images(8)
+            Me.btn_Salvar.Image = frm_Principal.img_Menus.Images(5)
+            Me.btn_Pesquisar.Image = frm_Principal.img_Menus.Images(3)
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
+        End Try
+    End Sub
+
 #Region "Form"
 
     Private Sub frm_PesqMateriais_Gravar_Itens_Shown(sender As Object, e As System.EventArgs) Handles MyBase.Shown

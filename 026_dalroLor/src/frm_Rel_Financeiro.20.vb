@@ -386,8 +386,8 @@ Partial Public Class frm_Rel_Financeiro
                     ' Both strings come from the same call and are appended straight after Sql and
                     ' SqlDiario inside the WHERE parentheses. The returned text must therefore
                     ' begin with its own connector, or be empty.
-                    Dim strFiltroDatas As String = montarFiltrosData() 'Filtros de datas para as tabelas de fato
-                    Dim strFiltroDatasLD As String = montarFiltrosData() 'Filtros de dataspara as tabelas diárias
+                    Dim strFiltroDatas As String = montarFiltrosData(False) 'Filtros de datas para as tabelas de fato
+                    Dim strFiltroDatasLD As String = montarFiltrosData(False) 'Filtros de dataspara as tabelas diárias
 
                     'Limpando as Tabelas Temporárias
 

@@ -5,6 +5,9 @@ Imports CrystalDecisions.Shared
 Partial Public Class frm_Tabela_Precos_Manutencao
     Inherits System.Windows.Forms.Form
 
+    ' Mode passed to ComFocus: lookup hint.
+    Private Const NumeroDecimalP As Byte = 1
+
     ' Mode passed to ComFocus/SemFocus: lookup hint / white back colour.
     Private Const NumeroInteiro As Byte = 1
 

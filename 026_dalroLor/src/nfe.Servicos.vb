@@ -131,8 +131,10 @@ Partial Public Class nfe
             Dim certificado As X509Certificate2 = Certificado_Digital(Ds_Nome_Certificado)
             If certificado Is Nothing Then Return ""
 
-            Dim documento As New XmlDocument With {.PreserveWhitespace = False}
+            Dim documento As New XmlDocument
             documento.Load(Ds_Origem)
+            ' From here on the text is kept exactly, so saving adds no whitespace to signed content.
+            documento.PreserveWhitespace = True
 
             Dim elemento As XmlElement = CType(documento.GetElementsByTagName(Ds_Elemento).Item(0), XmlElement)
             If elemento Is Nothing Then
@@ -169,7 +171,7 @@ Partial Public Class nfe
     ''' </summary>
     Private Function Enviar_SOAP(ByVal Ds_URL As String, ByVal certificado As X509Certificate2, ByVal Ds_Servico As String, ByVal Ds_Operacao As String, ByVal Ds_Dados As String, Optional ByVal Ds_Wrapper As String = "", Optional ByVal Ds_Namespace As String = Ds_Namespace_NFe) As String
         Dim Ds_Wsdl As String = Ds_Namespace & "/wsdl/" & Ds_Servico
-        Dim dados As New XmlDocument
+        Dim dados As New XmlDocument With {.PreserveWhitespace = True}
         dados.LoadXml(Ds_Dados)
 
         Dim corpo As String = "<nfeDadosMsg xmlns=""" & Ds_Wsdl & """>" & dados.DocumentElement.OuterXml & "</nfeDadosMsg>"
@@ -220,7 +222,7 @@ Partial Public Class nfe
 
     ''' <summary> The root element of a signed file, without its XML declaration. </summary>
     Private Function Xml_Sem_Declaracao(ByVal Ds_XML As String) As String
-        Dim documento As New XmlDocument
+        Dim documento As New XmlDocument With {.PreserveWhitespace = True}
         documento.LoadXml(Ds_XML)
         Return documento.DocumentElement.OuterXml
     End Function
@@ -235,7 +237,7 @@ Partial Public Class nfe
             Status_WS("Aguarde... Gerando Lote do Evento " & Ds_Evento & ".")
             If Not File.Exists(Ds_Caminho) Then Exit Sub
 
-            Dim documento As New XmlDocument
+            Dim documento As New XmlDocument With {.PreserveWhitespace = True}
             documento.Load(Ds_Caminho)
             If documento.DocumentElement.LocalName = "envEvento" Then Exit Sub
 

@@ -8,8 +8,9 @@ namespace Mivorio.Empresarial.Design.ViewModels
 {
     /// <summary>
     /// The base of the program's view models that read its database by SQL (026 FuncoesViewModel, which
-    /// hands these on to the module Funcoes: the server's date, the user's settings and group): a single
-    /// value of a field, or the rows of a query as a data set, on the program's connection entry.
+    /// hands these on to the module Funcoes: the server's date, the user's settings and group; 026's
+    /// DUIMP import view model): a single value of a field, the rows of a query as a data set or as an
+    /// ADODB recordset, on the program's connection entry.
     /// </summary>
     public class AppViewModel : Screen
     {
@@ -43,6 +44,23 @@ namespace Mivorio.Empresarial.Design.ViewModels
                 return default(T);
             var tipo = Nullable.GetUnderlyingType(typeof(T)) ?? typeof(T);
             return (T)(tipo.IsInstanceOfType(valor) ? valor : Convert.ChangeType(valor, tipo));
+        }
+
+        /// <summary>
+        /// The rows of the query in an ADODB recordset with a client cursor (026's screens read its fields
+        /// and add rows through it), on the database of the program's connection entry: read-only, or open
+        /// to AddNew/Update.
+        /// </summary>
+        protected ADODB.Recordset GetRecordset(string sql, bool somenteLeitura = false)
+        {
+            string conexao;
+            using (var contexto = AbrirContexto())
+                conexao = contexto.ConnectionString;
+
+            var recordset = new ADODB.Recordset { CursorLocation = ADODB.CursorLocationEnum.adUseClient };
+            recordset.Open(sql, "Provider=SQLOLEDB;" + conexao, ADODB.CursorTypeEnum.adOpenStatic,
+                somenteLeitura ? ADODB.LockTypeEnum.adLockReadOnly : ADODB.LockTypeEnum.adLockOptimistic);
+            return recordset;
         }
 
         /// <summary>The rows of the query in a data set, under the given table name.</summary>

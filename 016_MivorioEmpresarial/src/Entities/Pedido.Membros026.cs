@@ -4,5 +4,11 @@ namespace Mivorio.Empresarial.Entities
     public partial class Pedido
     {
         public string NumeroOrdemCompra { get; set; }
+
+        /// <summary>The payment intermediary of the order (CD_INTERMEDIADOR_PAGAMENTO).</summary>
+        public int? CodigoIntermediadorPagamento { get; set; }
+
+        /// <summary>The intermediary entity of the order (CD_ENTIDADE_INTERMEDIADOR).</summary>
+        public int? CodigoEntidadeIntermediador { get; set; }
     }
 }

@@ -1,7 +1,8 @@
 Namespace _Importar_NFe
     ''' <summary>
     ''' One document in the NF-e import list (frm_Importar_NFe.dgv_Pesquisa): the properties are the
-    ''' grid's DataPropertyNames, which the header-click sort reads by name.
+    ''' grid's DataPropertyNames, which the header-click sort reads by name, followed by the document
+    ''' data the import writes (parties, carrier, totals, instalments).
     ''' </summary>
     Public Class nNFe
         Public Property X_IMPORTAR As Boolean

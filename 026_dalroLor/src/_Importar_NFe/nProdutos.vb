@@ -1,7 +1,7 @@
 Namespace _Importar_NFe
     ''' <summary>
     ''' One item of the document chosen in the NF-e import list (frm_Importar_NFe.dgv_Produtos): the
-    ''' properties are the grid's DataPropertyNames.
+    ''' first properties are the grid's DataPropertyNames, the rest the item as Importar_NFe reads it.
     ''' </summary>
     Public Class nProdutos
         Public Property CD_MATERIAL As String

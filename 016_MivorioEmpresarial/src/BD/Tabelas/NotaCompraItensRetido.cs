@@ -24,7 +24,7 @@ namespace Mivorio.Empresarial.BD.Tabelas
         [Column("NR_ALIQUOTA_PIS")]
         public decimal AliquotaPis { get; set; }
 
-        [Column("CD_LANCAMENTO")]
+        [Column("CD_ENTRADA")]
         public int CodigoEntrada { get; set; }
 
         [Column("CD_IMPOSTO_RETIDO_CSLL")]

@@ -7,6 +7,7 @@ namespace Mivorio.Empresarial.Dominio.Entidades
         public int CodigoItem { get; set; }
         public int CodigoMaterial { get; set; }
         public int? CodigoCme { get; set; }
+        public decimal Quantidade { get; set; }
 
         /// <summary>The SELECT (without WHERE) whose aliases fill this class.</summary>
         public static string ObterSQL()

@@ -25,5 +25,20 @@ namespace Mivorio.Empresarial.Entities.Compras
 
         [Column("DS_SENHA_CLIENT_SECRET")]
         public string DescricaoSenhaClientSecret { get; set; }
+
+        /// <summary>The settings row's code, which the attendant groups' permissions refer to.</summary>
+        [Column("CD_CONFIGURACAO")]
+        public int CodigoConfiguracao { get; set; }
+
+        /// <summary>A quotation item starts with a zero unit value instead of the last one.</summary>
+        [Column("X_VALOR_UNITARIO_ZERADO")]
+        public bool ValorUnitarioZerado { get; set; }
+
+        [Column("X_PERMITE_IMPORTAR_XML_DIFERENTE_FILIAL")]
+        public bool BoolPermiteImportarXmlDiferenteFilial { get; set; }
+
+        /// <summary>The purchase order's items may be imported from a CSV file.</summary>
+        [Column("X_IMPORTAR_ITENS_ARQUIVO_CSV")]
+        public bool ImportarItensArquivoCsv { get; set; }
     }
 }

@@ -20,5 +20,9 @@ namespace Mivorio.Empresarial.Entities.Contabilidade
 
         [Column("NR_ALIQUOTA_CBS")]
         public decimal AliquotaCbs { get; set; }
+
+        /// <summary>The classification grants a presumed IBS/CBS credit.</summary>
+        [Column("X_CREDITO_PRESUMIDO_IBS_CBS")]
+        public bool XCreditoPresumido { get; set; }
     }
 }

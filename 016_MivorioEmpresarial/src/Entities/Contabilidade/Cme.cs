@@ -14,5 +14,25 @@ namespace Mivorio.Empresarial.Entities.Contabilidade
 
         [Column("CD_CLASSIFICACAO_TRIBUTARIA_IBS_CBS")]
         public int? CodigoClassificacaoTributariaIbsCbs { get; set; }
+
+        /// <summary>The nature moves stock.</summary>
+        [Column("X_ESTOQUE")]
+        public bool Estoque { get; set; }
+
+        /// <summary>The ICMS tax situation of the nature (DS_SITTRIBUTARIA).</summary>
+        [Column("DS_SITTRIBUTARIA")]
+        public string DescricaoSituacaoTributaria { get; set; }
+
+        /// <summary>The formula of the item's operation cost.</summary>
+        [Column("DS_REGRA_CUSTO_OPERACAO")]
+        public string DescricaoRegraCustoOperacao { get; set; }
+
+        /// <summary>The nature grants a presumed IBS/CBS credit.</summary>
+        [Column("X_CREDITO_PRESUMIDO_IBS_CBS")]
+        public bool XCreditoPresumido { get; set; }
+
+        /// <summary>The products' total enters the NF-e total.</summary>
+        [Column("X_TOTAL_PRODUTO_NFE")]
+        public bool TotalProdutoNfe { get; set; }
     }
 }

@@ -41,5 +41,29 @@ namespace Mivorio.Empresarial.Entities.Empresa
         /// <summary>The cost in the price tables is updated too.</summary>
         [Column("X_CUSTO_ATUALIZA_TABELA_PRECO")]
         public bool AtualizaCustoTabelaPreco { get; set; }
+
+        [Column("NR_FORMA_CALCULO")]
+        public Enum.FormaCalculoMarkup FormaCalculo { get; set; }
+
+        /// <summary>ICMS enters the markup.</summary>
+        [Column("X_ICMS")]
+        public bool UtilizaIcms { get; set; }
+
+        /// <summary>PIS and COFINS enter the markup.</summary>
+        [Column("X_PIS_COFINS")]
+        public bool UtilizaPisCofins { get; set; }
+
+        [Column("NR_PR_DESPESAS_FIXAS")]
+        public decimal PercentualDespesasFixas { get; set; }
+
+        [Column("NR_LUCRO_ESTIMADO")]
+        public decimal LucroEstimado { get; set; }
+
+        [Column("NR_LUCRO_MINIMO_ESTIMADO")]
+        public decimal LucroMinimoEstimado { get; set; }
+
+        /// <summary>How the markup value is rounded (Procedures.Arredonda_Valor's command: 0 none ... 4 whole value).</summary>
+        [Column("NR_ARREDONDAMENTO_MARKUP")]
+        public int ArredondamentoMarkup { get; set; }
     }
 }

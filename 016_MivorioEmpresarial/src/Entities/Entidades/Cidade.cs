@@ -6,5 +6,8 @@ namespace Mivorio.Empresarial.Entities.Entidades
         public int Codigo { get; set; }
         public string Descricao { get; set; }
         public string UF { get; set; }
+
+        /// <summary>The city's state (TBL_ENDERECO_ESTADOS.CD_ESTADO).</summary>
+        public int CodigoEstado { get; set; }
     }
 }

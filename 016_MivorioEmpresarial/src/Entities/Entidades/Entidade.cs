@@ -15,5 +15,8 @@ namespace Mivorio.Empresarial.Entities.Entidades
         public string Telefone { get; set; }
         public int CodigoCidade { get; set; }
         public int? CodigoClassificacao { get; set; }
+
+        /// <summary>X_ENTIDADE_PUBLICA: a public body or a cooperative.</summary>
+        public TipoEntidadePublica EntidadePublica { get; set; }
     }
 }

@@ -15,6 +15,10 @@ namespace Mivorio.Empresarial.Entities.Faturamento
         public int? CodigoCarteira { get; set; }
         public decimal Valor { get; set; }
         public decimal ValorMoeda { get; set; }
+
+        /// <summary>The currency the payment is in (CD_MOEDA); null for the local currency.</summary>
+        public int? CodigoMoeda { get; set; }
+
         public BD.Enumeradores.TipoPagamento TipoPagamento { get; set; }
         public int CodigoUsuario { get; set; }
         public int CodigoUsuarioAtualizou { get; set; }

@@ -8,5 +8,8 @@ namespace Mivorio.Empresarial.Entities.Financeiro
 
         /// <summary>Whether the wallet shows the cash opening and closing (TBL_FINANCEIRO_CARTEIRA.X_EXIBIR_ABERTURA_FECHAMENTO_CAIXA).</summary>
         public bool ExibirAberturaFechamentoCaixa { get; set; }
+
+        /// <summary>A sale's open instalments are settled when it is returned (TBL_FINANCEIRO_CARTEIRA.X_BAIXAR_PARCELA_DEVOLUCAO).</summary>
+        public bool BaixarParcelaDevolucao { get; set; }
     }
 }

@@ -12,5 +12,14 @@ namespace Mivorio.Empresarial.Entities.Financeiro
         public int CodigoMetodoRecalculoParcelas { get; set; }
 
         public ModoConferenciaCaixa ModoConferenciaCaixa { get; set; }
+
+        /// <summary>Payments need an authorisation before they go to the bank (X_CONTROLE_AUTORIZACAO_PAGAMENTO).</summary>
+        public bool AutorizacaoControlePagamentos { get; set; }
+
+        /// <summary>A payable's write-off takes the ledger account of the payable (X_BUSCAR_CONTA_CONTABIL_CONTAS_A_PAGAR).</summary>
+        public bool BuscarContaContabilContasAPagar { get; set; }
+
+        /// <summary>The multiple write-off shows cost centre and managerial account (X_EXIBIR_CENTRO_CUSTO_CONTA_GERENCIAL_BAIXA_MULTIPLA).</summary>
+        public bool ExibirCentroCustoContaGerencialBaixaMultipla { get; set; }
     }
 }

@@ -24,6 +24,9 @@ namespace Mivorio.Empresarial.Entities.Materiais
         [Column("CD_LOTE")]
         public int CodigoLote { get; set; }
 
+        [Column("CD_ALMOXARIFADO")]
+        public int? CodigoAlmoxarifado { get; set; }
+
         [Column("NR_QUANTIDADE_APONTADA")]
         public decimal NumeroQuantidadeApontada { get; set; }
     }

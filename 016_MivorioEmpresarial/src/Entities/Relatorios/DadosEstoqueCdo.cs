@@ -8,6 +8,9 @@ namespace Mivorio.Empresarial.Entities.Relatorios
         public DadosEstoqueCdoBloco1 DadosBloco1 { get; set; }
         public DadosEstoqueCdoBloco2 DadosBloco2 { get; set; }
         public DadosEstoqueCdoBloco3 DadosBloco3 { get; set; }
+
+        /// <summary>The stock balance after the month's adjustments, printed between blocks 2 and 3.</summary>
+        public decimal SaldoEstoqueAjustado { get; set; }
     }
 
     /// <summary>Block 1: opening balance, the month's entries and imports, processed output, sales and returns, closing stock.</summary>

@@ -34,6 +34,10 @@ namespace Mivorio.Empresarial.Entities.Usuarios
         [Column("X_CONTROLA_REIMPRESSAO_REQUISICAO")]
         public bool xControlaReimpressaoRequisicao { get; set; }
 
+        /// <summary>The user must check the products of a sales note before it is issued.</summary>
+        [Column("X_OBRIGAR_CONFERIR_PRODUTOS")]
+        public bool ObrigarConferirProdutos { get; set; }
+
         /// <summary>The user may finalize a purchase (incoming note).</summary>
         [Column("X_FINALIZAR_COMPRA")]
         public bool FinalizarCompra { get; set; }

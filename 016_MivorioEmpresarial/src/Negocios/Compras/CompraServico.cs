@@ -1,3 +1,4 @@
+using System.Collections.Generic;
 using System.Linq;
 using LinqToDB;
 using LinqToDB.Data;
@@ -49,6 +50,15 @@ namespace Mivorio.Empresarial.Negocios.Compras
                     where i.CodigoMaterial == codigoMaterial && n.CodigoEmpresa == _codigoEmpresa && n.CodigoFilial == _codigoFilial
                     orderby n.DataEmissao descending, n.Codigo descending, i.Codigo descending
                     select i).FirstOrDefault();
+        }
+
+        /// <summary>The purchase orders whose items the entry invoice took in (TBL_COMPRAS_ORDEM_COMPRA_ITENS_NF_ENTRADA).</summary>
+        public List<BD.Tabelas.Compras.OrdemCompra> ObterOrdensCompraVinculadasImportacao(int codigoEntrada)
+        {
+            return _contexto.Consultar<BD.Tabelas.Compras.OrdemCompra>(
+                "SELECT O.CD_ORDEM_COMPRA AS CodigoOrdemCompra, O.CD_ENTIDADE AS CodigoEntidade, O.DT_EMISSAO AS DataEmissao FROM TBL_COMPRAS_ORDEM_COMPRA O " +
+                "WHERE O.CD_ORDEM_COMPRA IN (SELECT V.CD_ORDEM_COMPRA FROM TBL_COMPRAS_ORDEM_COMPRA_ITENS_NF_ENTRADA V WHERE V.CD_LANCAMENTO_ENTRADA = @entrada) " +
+                "ORDER BY O.CD_ORDEM_COMPRA", new DataParameter("entrada", codigoEntrada));
         }
     }
 }

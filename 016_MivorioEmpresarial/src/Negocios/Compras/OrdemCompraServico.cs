@@ -1,8 +1,11 @@
 using System;
 using System.Collections.Generic;
 using System.Linq;
+using System.Windows.Forms;
 using LinqToDB.Data;
 using Mivorio.Empresarial.BD;
+using Mivorio.Empresarial.BD.Tabelas.GerenciadorEmpresa;
+using Mivorio.Empresarial.Negocios.Faturamento.Cadastros;
 
 namespace Mivorio.Empresarial.Negocios.Compras
 {
@@ -23,6 +26,49 @@ namespace Mivorio.Empresarial.Negocios.Compras
             _codigoUsuario = codigoUsuario;
             _codigoFilial = codigoFilial;
             _codigoEmpresa = codigoEmpresa;
+        }
+
+        /// <summary>Tells the user why an authorisation was refused (a message box).</summary>
+        public Action<string> Avisar { get; set; } =
+            mensagem => MessageBox.Show(mensagem, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation);
+
+        /// <summary>
+        /// Authorises the order by the user's group when the department's available balance covers its value and
+        /// the group may authorise under the purchase setting; the authorisation is recorded once per group. The
+        /// user is told why when it is refused.
+        /// </summary>
+        public bool AutorizarOrdemCompraComControleSaldoDepartamento(Usuario usuario, int codigoOrdemCompra, int codigoDepartamento, decimal valorOrdemCompra)
+        {
+            var saldo = new DepartamentoServico(_contexto, _codigoUsuario, _codigoFilial, _codigoEmpresa).BuscarDepartamentoSaldoDisponivelPorId(codigoDepartamento);
+            if (saldo == null || saldo.ValorDisponivel < valorOrdemCompra)
+            {
+                Avisar("Valor da Ordem de Compra é maior do que o saldo dísponivel." + Environment.NewLine +
+                       $"Saldo atual: {saldo?.ValorDisponivel ?? 0m:N2}" + Environment.NewLine +
+                       $"Valor da Ordem de Compra: {valorOrdemCompra:N2}" + Environment.NewLine +
+                       $"Valor total já faturado para este departamento: {saldo?.ValorGastoOrdemCompra ?? 0m:N2}");
+                return false;
+            }
+
+            if (usuario?.CodigoGrupo == null)
+            {
+                Avisar("Usuario não possui grupo vinculado a sua configuração.");
+                return false;
+            }
+
+            var configuracao = new CompraConfiguracaoServico(_contexto, _codigoUsuario, _codigoFilial, _codigoEmpresa).BuscarConfiguracaoCompras();
+            if (configuracao == null || new CompraConfiguracaoServico(_contexto, _codigoUsuario, _codigoFilial, _codigoEmpresa)
+                    .BuscarPermissaoGrupo(configuracao.CodigoConfiguracao, usuario.CodigoGrupo.Value) == null)
+            {
+                Avisar("Grupo não possui permissão.");
+                return false;
+            }
+
+            if (InserirNovoRegistroPermissaoDepartamento(codigoOrdemCompra, usuario.Codigo, usuario.CodigoGrupo.Value) == null)
+            {
+                Avisar($"Autorização pelo usuário: {usuario.NomeUsuario} já concedida.");
+                return false;
+            }
+            return true;
         }
 
         /// <summary>The authorisations the order received.</summary>

@@ -1,5 +1,9 @@
 using System;
+using System.Collections.Generic;
 using System.Linq;
+using LinqToDB;
+using Mivorio.Empresarial.BD;
+using Mivorio.Empresarial.BD.Tabelas.Contabilidade;
 using static Mivorio.Empresarial.Negocios.SqlNegocios;
 
 namespace Mivorio.Empresarial.Negocios.Contabilidade
@@ -7,6 +11,13 @@ namespace Mivorio.Empresarial.Negocios.Contabilidade
     /// <summary>Apportionment models (TBL_CONTABIL_MODELO_RATEIO) and their items (TBL_CONTABIL_MODELO_RATEIO_ITENS).</summary>
     public class ModeloRateioServico
     {
+        /// <summary>The items of the model.</summary>
+        public List<ModeloRateioItens> BuscarQuantidadeItensModeloRateio(int codigoModelo)
+        {
+            using (var contexto = new BancoContexto())
+                return contexto.GetTable<ModeloRateioItens>().Where(i => i.CodigoModelo == codigoModelo).OrderBy(i => i.CodigoItem).ToList();
+        }
+
         /// <summary>
         /// Gives every item of the model an equal share of 100% (four decimals); the last item takes what
         /// rounding left, so the shares add up to 100.

@@ -1,6 +1,7 @@
 using System;
 using System.Collections.Generic;
 using System.Linq;
+using LinqToDB;
 using Mivorio.Empresarial.DBO;
 using Mivorio.Empresarial.Entities.Materiais;
 using static Mivorio.Empresarial.Negocios.SqlNegocios;
@@ -44,6 +45,13 @@ namespace Mivorio.Empresarial.Negocios.Estoque
                 "SELECT CD_ID AS Codigo, CD_ENTRADA AS CodigoOrdemProducao, CD_MATERIAL AS CodigoMaterial, DS_MATERIAL AS DescricaoMaterial, " +
                 "ISNULL(CD_LOTE, 0) AS CodigoLote, ISNULL(NR_QUANTIDADE_APONTADA, 0) AS NumeroQuantidadeApontada " +
                 "FROM TBL_ORDEM_PRODUCAO_CONSUMO WHERE CD_ENTRADA = @ordem AND CD_MATERIAL = @material", P("ordem", codigoOrdem), P("material", codigoMaterial));
+        }
+
+        /// <summary>The components of the material's technical sheet.</summary>
+        public List<BD.Tabelas.Materiais.MateriaisFichaTecnica> BuscarMateriasFichaTecnica(int codigoMaterial)
+        {
+            using (var contexto = new BD.BancoContexto())
+                return contexto.GetTable<BD.Tabelas.Materiais.MateriaisFichaTecnica>().Where(f => f.CodigoMaterial == codigoMaterial).OrderBy(f => f.CodigoItem).ToList();
         }
 
         /// <summary>The material (TBL_MATERIAIS); null when there is none.</summary>

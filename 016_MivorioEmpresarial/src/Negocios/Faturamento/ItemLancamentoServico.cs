@@ -3,6 +3,7 @@ using System.Linq;
 using LinqToDB.Data;
 using Mivorio.Empresarial.BD;
 using Mivorio.Empresarial.DBO;
+using Mivorio.Empresarial.Entities.Faturamento;
 using Mivorio.Empresarial.Entities.Financeiro;
 using Mivorio.Empresarial.Entities.Materiais;
 using static Mivorio.Empresarial.Negocios.SqlNegocios;
@@ -88,8 +89,11 @@ namespace Mivorio.Empresarial.Negocios.Faturamento
                 P("forma", codigoFormaPagamento.Trim())).FirstOrDefault() ?? 0m;
         }
     }
+}
 
-    /// <summary>The item of a grouped billing whose stock is checked.</summary>
+namespace Mivorio.Empresarial.Entities.Faturamento
+{
+    /// <summary>The item of a grouped billing whose stock is checked (ItemLancamentoServico), in the namespace the billing screen imports.</summary>
     public class DadosItensFaturamentoAgrupado
     {
         public int CodigoCme { get; set; }

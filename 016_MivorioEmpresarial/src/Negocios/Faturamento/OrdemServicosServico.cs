@@ -15,8 +15,8 @@ namespace Mivorio.Empresarial.Negocios.Faturamento
             "INSERT INTO TBL_ORDEM_SERVICO_MATERIA_PRIMA (CD_ORDEM, CD_ITEM, CD_USUARIO, CD_USUARIOAT, CD_MATERIAL, DS_MATERIAL, DS_UNIDADE, NR_QUANTIDADE, " +
             "VL_UNITARIO, VL_TOTAL, DT_CADASTRO, DT_ATUALIZACAO, CD_ITEM_VINCULADO, CD_MATERIAL_VINCULADO) " +
             "SELECT @ordem, (SELECT ISNULL(MAX(CD_ITEM), 0) + 1 FROM TBL_ORDEM_SERVICO_MATERIA_PRIMA WHERE CD_ORDEM = @ordem), @usuario, @usuario, M.CD_MATERIAL, " +
-            "M.DS_MATERIAL, M.DS_UNIDADE, @quantidade, ISNULL(M.VL_CUSTO_REPOSICAO, 0), ROUND(@quantidade * ISNULL(M.VL_CUSTO_REPOSICAO, 0), 2), GETDATE(), GETDATE(), @item, @produto " +
-            "FROM TBL_MATERIAIS M WHERE M.CD_MATERIAL = @material";
+            "M.DS_MATERIAL, M.DS_ABREVIATURA, @quantidade, ISNULL(M.VL_CUSTO_REPOSICAO, 0), ROUND(@quantidade * ISNULL(M.VL_CUSTO_REPOSICAO, 0), 2), GETDATE(), GETDATE(), @item, @produto " +
+            "FROM SEL_MATERIAIS M WHERE M.CD_MATERIAL = @material";
 
         private readonly int _codigoUsuario;
         private readonly int _codigoFilial;

@@ -99,5 +99,11 @@ namespace Mivorio.Empresarial.Negocios.Faturamento
         {
             new DescontoQuantidadeSubGrupo(_contexto, "TBL_PEDIDOS_ITENS", "CD_PEDIDO", "PC_DESCONTO").Recalcular(codigoPedido);
         }
+
+        /// <summary>The IRRF of each item of the order, at its nature's rate.</summary>
+        public void CalcularIrrfItens(int codigoPedido)
+        {
+            RetencaoItens.CalcularIrrf(_contexto, "TBL_PEDIDOS_ITENS", "CD_PEDIDO", codigoPedido);
+        }
     }
 }

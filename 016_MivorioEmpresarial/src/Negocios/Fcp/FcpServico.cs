@@ -18,7 +18,7 @@ namespace Mivorio.Empresarial.Negocios.Fcp
         {
             { OrigemLancamento.Pedido, ("TBL_PEDIDOS_ITENS", "CD_PEDIDO") },
             { OrigemLancamento.NotaFaturamento, ("TBL_NOTAS_FATURAMENTO_ITENS", "CD_LANCAMENTO") },
-            { OrigemLancamento.OutrasNotas, ("TBL_NOTAS_EMITIDAS_ITENS", "CD_LANCAMENTO") },
+            { OrigemLancamento.OutrasNotas, ("TBL_NOTAS_EMITIDAS_ITENS", "CD_NOTA") },
             { OrigemLancamento.Orcamento, ("TBL_ORCAMENTOS_ITENS", "CD_ORCAMENTO") },
         };
 

@@ -5,6 +5,8 @@ namespace Mivorio.Empresarial.Negocios.Fcp.Enum
     {
         Pedido = 1,
         NotaFaturamento = 2,
+        /// <summary>The sales invoice under the name the quote and other-notes screens give it.</summary>
+        Faturamento = NotaFaturamento,
         OutrasNotas = 3,
         Orcamento = 4,
 
@@ -23,5 +25,6 @@ namespace Mivorio.Empresarial.Negocios.Fcp.Enum
         Requisicao,
         TelaOutrasNotas,
         CompraNfe,
+        ContasPagar,
     }
 }

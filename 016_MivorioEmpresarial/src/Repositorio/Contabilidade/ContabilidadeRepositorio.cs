@@ -7,7 +7,7 @@ using Mivorio.Empresarial.Entities.Contabilidade;
 namespace Mivorio.Empresarial.Repositorio.Contabilidade
 {
     /// <summary>Operation natures (TBL_CME) and IBS/CBS classifications, read on the program's database.</summary>
-    public class ContabilidadeRepositorio
+    public partial class ContabilidadeRepositorio
     {
         private readonly IRepositorioBase _repositorio;
 
@@ -26,6 +26,12 @@ namespace Mivorio.Empresarial.Repositorio.Contabilidade
         {
             using (var contexto = new BancoContextoBase())
                 return contexto.GetTable<ClassificacaoTributaria>().FirstOrDefault(x => x.Codigo == codigo);
+        }
+
+        /// <summary>The row of T with that code in its primary key (the note whose observation an accounting entry shows), or null.</summary>
+        public T ObterEntidade<T>(int codigo)
+        {
+            return EntidadesMapeadas.BuscarPorChave<T>(codigo);
         }
     }
 }

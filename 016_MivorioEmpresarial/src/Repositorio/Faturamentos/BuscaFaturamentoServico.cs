@@ -1,5 +1,6 @@
 using System.Linq;
 using LinqToDB;
+using LinqToDB.Data;
 using Mivorio.Empresarial.BD;
 using Mivorio.Empresarial.BD.Tabelas;
 
@@ -32,6 +33,15 @@ namespace Mivorio.Empresarial.Repositorio.Faturamentos
         public SerieNota ObterCodigoSintegraSerieNota(int codigoSerie)
         {
             return _contexto.GetTable<SerieNota>().FirstOrDefault(x => x.Codigo == codigoSerie);
+        }
+
+        /// <summary>The service order (TBL_ORDEM_SERVICO, its customer in CD_CLIENTE), or null.</summary>
+        public Entities.Faturamento.OrdemServico.OrdemServico ObterOrdemServico(int codigoOrdem)
+        {
+            return _contexto.Consultar<Entities.Faturamento.OrdemServico.OrdemServico>(
+                "SELECT CD_ORDEM AS Codigo, CD_EMPRESA AS CodigoEmpresa, CD_FILIAL AS CodigoFilial, CD_CLIENTE AS CodigoEntidade, CD_FORMA_PAGAMENTO AS CodigoFormaPagamento " +
+                "FROM TBL_ORDEM_SERVICO WHERE CD_ORDEM = @ordem",
+                new DataParameter("ordem", codigoOrdem)).FirstOrDefault();
         }
     }
 }

@@ -2,6 +2,7 @@ using System.Linq;
 using LinqToDB;
 using Mivorio.Empresarial.BD;
 using Mivorio.Empresarial.BD.Tabelas;
+using Mivorio.Empresarial.BD.Tabelas.Faturamento;
 using Mivorio.Empresarial.Entities.Configuracoes;
 
 namespace Mivorio.Empresarial.Repositorio.Faturamentos
@@ -14,6 +15,13 @@ namespace Mivorio.Empresarial.Repositorio.Faturamentos
         {
             using (var contexto = new BancoContexto())
                 return contexto.GetTable<Imposto>().FirstOrDefault(i => i.Codigo == codigoEmpresa);
+        }
+
+        /// <summary>The branch's quotation settings (TBL_CONFIGURACOES_ORCAMENTOS), or null.</summary>
+        public ConfiguracaoOrcamento ObterConfiguracoesOrcamento(int codigoEmpresa, int codigoFilial)
+        {
+            using (var contexto = new BancoContexto())
+                return contexto.GetTable<ConfiguracaoOrcamento>().FirstOrDefault(c => c.CodigoEmpresa == codigoEmpresa && c.CodigoFilial == codigoFilial);
         }
 
         /// <summary>The branch's NFS-e settings, or null.</summary>

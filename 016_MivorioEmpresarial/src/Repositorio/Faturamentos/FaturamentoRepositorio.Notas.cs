@@ -27,6 +27,15 @@ namespace Mivorio.Empresarial.Repositorio.Faturamentos
                     new DataParameter("pedido", codigoPedido)).FirstOrDefault();
         }
 
+        /// <summary>The taxes withheld on the purchase entry (TBL_COMPRAS_NOTAFISCAL_ENTRADA_RETIDO: INSS, ISSQN, IRRF, PIS, COFINS, CSLL); 0 when none.</summary>
+        public decimal RetornarValorTotalImpostosEntrada(int codigoEntrada)
+        {
+            using (var contexto = new BancoContexto())
+                return contexto.Query<decimal>(
+                    "SELECT ISNULL(SUM(VL_INSS) + SUM(VL_ISSQN) + SUM(VL_IRRF) + SUM(VL_PIS) + SUM(VL_COFINS) + SUM(VL_CSLL),0) AS VL_RETIDO FROM DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA_RETIDO WHERE CD_ENTRADA = @entrada",
+                    new DataParameter("entrada", codigoEntrada)).First();
+        }
+
         /// <summary>The invoice's service lines (TBL_NOTAS_FATURAMENTO_SERVICOS).</summary>
         public List<NotaFiscalServicoItem> ObterServicos(int codigoLancamento)
         {

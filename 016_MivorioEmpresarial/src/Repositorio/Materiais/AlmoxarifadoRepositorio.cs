@@ -7,7 +7,7 @@ using Mivorio.Empresarial.DBO;
 namespace Mivorio.Empresarial.Repositorio.Materiais
 {
     /// <summary>The warehouses (TBL_MATERIAIS_ALMOXARIFADO) and the stock they hold (TBL_MATERIAIS_ESTOQUE_ALMOXARIFADO).</summary>
-    public class AlmoxarifadoRepositorio
+    public class AlmoxarifadoRepositorio : IAlmoxarifadoRepositorio
     {
         public AlmoxarifadoRepositorio()
         {

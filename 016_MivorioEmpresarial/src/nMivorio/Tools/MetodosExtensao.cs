@@ -95,18 +95,6 @@ namespace nMivorio.Tools
             return DateMivorio.FormatarDataUniversal(data);
         }
 
-        /// <summary>True when the value is 0 and zero counts as empty.</summary>
-        public static bool IsNullOrEmpty(this decimal valor, bool zeroVazio)
-        {
-            return zeroVazio && valor == 0m;
-        }
-
-        /// <summary>True when the value is 0 and zero counts as empty.</summary>
-        public static bool IsNullOrEmpty(this int valor, bool zeroVazio)
-        {
-            return zeroVazio && valor == 0;
-        }
-
         internal static bool TentarDecimal(string valor, out decimal numero)
         {
             var texto = (valor ?? string.Empty).Trim();

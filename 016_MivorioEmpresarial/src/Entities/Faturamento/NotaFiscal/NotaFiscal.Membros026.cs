@@ -54,7 +54,22 @@ namespace Mivorio.Empresarial.Entities.Faturamento.NotaFiscal
         public string Observacao { get; set; }
 
         [Column("NR_NUMERO_NFSE")]
-        public string NumeroNFSe { get; set; }
+        public long? NumeroNFSe { get; set; }
+
+        /// <summary>The NFS-e's verification code.</summary>
+        [Column("DS_VERIFICACAO_NFSE")]
+        public string CodigoVerificador { get; set; }
+
+        /// <summary>The link the issued NFS-e is viewed and printed at.</summary>
+        [Column("DS_LINK_IMPRESSAO_RPS_NFSE")]
+        public string LinkNfse { get; set; }
+
+        [Column("X_CANCELAMENTO_NFSE")]
+        public bool Cancelamento { get; set; }
+
+        /// <summary>The customer's delivery address (its item) the note goes to; 0 for the main address.</summary>
+        [Column("NR_ITEM_ENDERECO_ENTREGA_NF")]
+        public int CodigoItemEntrega { get; set; }
 
         [Column("NR_LOTE_NFSE")]
         public string NumeroLote { get; set; }

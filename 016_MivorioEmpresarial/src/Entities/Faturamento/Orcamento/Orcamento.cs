@@ -4,5 +4,8 @@ namespace Mivorio.Empresarial.Entities.Faturamento.Orcamento
     public class Orcamento : LancamentoFaturamento
     {
         public int CodigoStatusSituacao { get; set; }
+
+        /// <summary>The number of volumes on the quotation (NR_QUANTIDADE), copied to the note it generates.</summary>
+        public decimal NumeroQuantidade { get; set; }
     }
 }

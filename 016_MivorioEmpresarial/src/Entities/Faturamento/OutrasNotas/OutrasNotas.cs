@@ -10,5 +10,16 @@ namespace Mivorio.Empresarial.Entities.Faturamento.OutrasNotas
         public int? CodigoVendedor { get; set; }
         public string ChaveNfe { get; set; }
         public decimal Valor { get; set; }
+
+        /// <summary>The note's collection wallet (CD_CARTEIRA).</summary>
+        public int? CodigoCarteira { get; set; }
+
+        /// <summary>The sales note already generated from this note for its industrialised products (CD_NOTA_PRODUTO_INDUSTRIALIZADO); 0 or null when none.</summary>
+        public int? CodigoNotaProdutoIndustrializado { get; set; }
+
+        /// <summary>The note's document type (CD_TIPO_DOCUMENTO).</summary>
+        public int CodigoTipoDocumento { get; set; }
+
+        public string Observacao { get; set; }
     }
 }

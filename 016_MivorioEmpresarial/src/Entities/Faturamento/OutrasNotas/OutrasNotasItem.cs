@@ -14,5 +14,14 @@ namespace Mivorio.Empresarial.Entities.Faturamento.OutrasNotas
         public int CodigoCme { get; set; }
 
         public int CodigoMaterial { get; set; }
+
+        /// <summary>The material's description.</summary>
+        public string Material { get; set; }
+
+        public decimal Quantidade { get; set; }
+
+        public decimal ValorUnitario { get; set; }
+
+        public decimal ValorTotal { get; set; }
     }
 }

@@ -30,6 +30,10 @@ namespace Mivorio.Empresarial.Entities.Importacoes.NFCom
         /// <summary>IBGE code of the issuer's city (cMun).</summary>
         public string CodigoMunicipio { get; set; }
         public string UF { get; set; }
+        public string InscricaoEstadual { get; set; }
+        public string Fantasia { get; set; }
+        public string CEP { get; set; }
+        public string Logradouro { get; set; }
     }
 
     /// <summary>Totals of the NFCom (total).</summary>

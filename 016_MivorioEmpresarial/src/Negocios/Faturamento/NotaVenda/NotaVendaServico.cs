@@ -78,8 +78,8 @@ namespace Mivorio.Empresarial.Negocios.Faturamento.NotaVenda
             List<ComponenteFichaTecnica> componentes;
             using (var contexto = new BancoContexto())
                 componentes = contexto.Consultar<ComponenteFichaTecnica>(
-                    "SELECT M.DS_MATERIAL AS Descricao, M.DS_UNIDADE AS Unidade, F.NR_QUANTIDADE AS Quantidade FROM TBL_MATERIAIS_FICHA_TECNICA F " +
-                    "INNER JOIN TBL_MATERIAIS M ON M.CD_MATERIAL = F.CD_MATERIAL_FICHA_TECNICA WHERE F.CD_MATERIAL = @material ORDER BY F.CD_ITEM",
+                    "SELECT M.DS_MATERIAL AS Descricao, M.DS_ABREVIATURA AS Unidade, F.NR_QUANTIDADE AS Quantidade FROM TBL_MATERIAIS_FICHA_TECNICA F " +
+                    "INNER JOIN SEL_MATERIAIS M ON M.CD_MATERIAL = F.CD_MATERIAL_FICHA_TECNICA WHERE F.CD_MATERIAL = @material ORDER BY F.CD_ITEM",
                     new DataParameter("material", codigoMaterial));
             var linhas = componentes.Select(c => $"{c.Descricao}: {(c.Quantidade * (decimal)quantidade).ToString("#,##0.####", CultureInfo.CurrentCulture)} {c.Unidade}".TrimEnd());
             var texto = string.Join("\r\n", linhas);

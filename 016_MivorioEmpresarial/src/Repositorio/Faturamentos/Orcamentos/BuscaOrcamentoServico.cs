@@ -1,7 +1,9 @@
 using System;
+using System.Collections.Generic;
 using System.Linq;
 using LinqToDB.Data;
 using Mivorio.Empresarial.BD;
+using Mivorio.Empresarial.Dominio.Entidades;
 using Mivorio.Empresarial.Entities.Faturamento.Orcamento;
 
 namespace Mivorio.Empresarial.Repositorio.Faturamentos.Orcamentos
@@ -33,6 +35,15 @@ namespace Mivorio.Empresarial.Repositorio.Faturamentos.Orcamentos
                     "SELECT CD_ORCAMENTO, CD_FORMA_PAGAMENTO, CD_STATUS_SITUACAO FROM TBL_ORCAMENTOS WHERE CD_ORCAMENTO = @orcamento",
                     new DataParameter("orcamento", codigoOrcamento))
                 .FirstOrDefault();
+        }
+
+        /// <summary>The quotation's items (TBL_ORCAMENTOS_ITENS) with their quantity, in item order, as the screens reprice them.</summary>
+        public List<OrcamentoItem> ObterOrcamentoItens(int codigoOrcamento)
+        {
+            return _contexto.Consultar<OrcamentoItem>(
+                "SELECT CD_ORCAMENTO AS CodigoOrcamento, CD_ITEM AS CodigoItem, CD_MATERIAL AS CodigoMaterial, CD_CME AS CodigoCme, NR_QUANTIDADE AS Quantidade " +
+                "FROM TBL_ORCAMENTOS_ITENS WHERE CD_ORCAMENTO = @orcamento ORDER BY CD_ITEM",
+                new DataParameter("orcamento", codigoOrcamento));
         }
     }
 }

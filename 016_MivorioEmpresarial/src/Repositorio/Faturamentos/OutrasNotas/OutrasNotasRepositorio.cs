@@ -14,7 +14,7 @@ namespace Mivorio.Empresarial.Repositorio.Faturamentos.OutrasNotas
     /// numbers of their items (TBL_NOTAS_EMITIDAS_ITENS_NUMEROS_SERIE, the screen's item being CD_ITEM_NF as in
     /// 026's own SQL) and their document types.
     /// </summary>
-    public class OutrasNotasRepositorio
+    public partial class OutrasNotasRepositorio
     {
         public OutrasNotasRepositorio()
         {

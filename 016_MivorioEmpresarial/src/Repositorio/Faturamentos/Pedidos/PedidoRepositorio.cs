@@ -17,7 +17,7 @@ namespace Mivorio.Empresarial.Repositorio.Faturamentos.Pedidos
     /// Sales orders (TBL_PEDIDOS, TBL_PEDIDOS_ITENS), the order settings of a branch, and the orders and
     /// order types linked to the sales-force service.
     /// </summary>
-    public class PedidoRepositorio
+    public partial class PedidoRepositorio
     {
         private readonly BancoContextoBase _contexto;
 

@@ -1,0 +1,15 @@
+using LinqToDB.Mapping;
+
+namespace Mivorio.Empresarial.BD.Tabelas.Contabilidade
+{
+    /// <summary>An accounting table (TBL_CONTABIL_TABELA_CONTABIL), whose name the settlement screens show by its code.</summary>
+    [Table("TBL_CONTABIL_TABELA_CONTABIL")]
+    public class TabelaContabil
+    {
+        [Column("CD_TABELA_CONTABIL"), PrimaryKey]
+        public int Codigo { get; set; }
+
+        [Column("DS_TABELA_CONTABIL")]
+        public string Descricao { get; set; }
+    }
+}

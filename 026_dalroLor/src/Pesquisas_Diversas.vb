@@ -1,0 +1,267 @@
+' Searches that single screens open and no file held, over the search screen Pesquisa_Lista.
+
+''' <summary>
+''' The branch's active CREA prescription registrations (TBL_EMPRESAS_FILIAIS_RECEITAS_CREA); the
+''' prescriptions screen reads the chosen CD_RECEITA from Codigo_Pesquisado.
+''' </summary>
+Public Class frm_PesqFilial_Receita_Crea
+    Inherits Pesquisa_Lista
+
+    Public Sub New()
+        MyBase.New("Pesquisa de Receitas CREA da Filial", "CD_RECEITA", "DS_NOME_RESPONSAVEL")
+    End Sub
+
+    Protected Overrides Function Consulta(ByRef Valores As List(Of Object)) As String
+        Valores.Add(Codigo_Filial)
+        Return "SELECT R.*, E.DS_ENTIDADE AS DS_NOME_RESPONSAVEL FROM DBO.TBL_EMPRESAS_FILIAIS_RECEITAS_CREA R LEFT JOIN DBO.TBL_ENTIDADES E ON E.CD_ENTIDADE = R.CD_RESPONSAVEL" &
+               " WHERE R.CD_FILIAL = ? AND R.X_INATIVA = 0 ORDER BY R.CD_RECEITA"
+    End Function
+
+    Protected Overrides Sub Devolver(ByVal Linha_Escolhida As DataGridViewRow)
+    End Sub
+End Class
+
+''' <summary>
+''' The contacts that have an e-mail (SEL_ENTIDADES_CONTATOS, with their entity's name): the chosen
+''' address is added to frm_Email's recipients (txt_Destinatario) or, opened for the blind copy
+''' (frm_Nome suffix _Copia_Oculta), to txt_Copia_Oculta, separated by ";".
+''' </summary>
+Public Class frm_PesqEmail_Contatos
+    Inherits Pesquisa_Lista
+
+    Public Sub New()
+        MyBase.New("Pesquisa de E-mails dos Contatos", "DS_EMAIL", "DS_CONTATO")
+    End Sub
+
+    Protected Overrides Function Consulta(ByRef Valores As List(Of Object)) As String
+        Return "SELECT C.DS_CONTATO, C.DS_EMAIL, E.DS_ENTIDADE FROM DBO.SEL_ENTIDADES_CONTATOS C LEFT JOIN DBO.TBL_ENTIDADES E ON E.CD_ENTIDADE = C.CD_ENTIDADE" &
+               " WHERE ISNULL(C.DS_EMAIL, '') <> '' ORDER BY C.DS_CONTATO"
+    End Function
+
+    Protected Overrides Sub Devolver(ByVal Linha_Escolhida As DataGridViewRow)
+        If Chamou Is Nothing Then Exit Sub
+        Dim Campo = Chamou.Controls.Find(If(Nome_Chamou.EndsWith("_Copia_Oculta"), "txt_Copia_Oculta", "txt_Destinatario"), True).FirstOrDefault()
+        If Campo Is Nothing Then Exit Sub
+        Dim Email As String = Convert.ToString(Linha_Escolhida.Cells("DS_EMAIL").Value)
+        Campo.Text = If(Trim(Campo.Text) = "", Email, Trim(Campo.Text).TrimEnd(";"c) & ";" & Email)
+    End Sub
+End Class
+
+''' <summary>The current-account transfers of the company (SEL_FINANCEIRO_CONTA_CORRENTE_TRANSFERENCIAS); the transfer screen loads the chosen Codigo_Pesquisado.</summary>
+Public Class frm_PesqFinanceiro_Conta_Corrente_Transferencias
+    Inherits Pesquisa_Lista
+
+    Public Sub New()
+        MyBase.New("Pesquisa de Transferências entre Contas Correntes", "CD_TRANSFERENCIA", "CD_TRANSFERENCIA")
+    End Sub
+
+    Protected Overrides Function Consulta(ByRef Valores As List(Of Object)) As String
+        Valores.Add(Codigo_Empresa)
+        Return "SELECT * FROM DBO.SEL_FINANCEIRO_CONTA_CORRENTE_TRANSFERENCIAS WHERE CD_EMPRESA = ? ORDER BY CD_TRANSFERENCIA DESC"
+    End Function
+
+    Protected Overrides Sub Devolver(ByVal Linha_Escolhida As DataGridViewRow)
+    End Sub
+End Class
+
+''' <summary>
+''' The crops (TBL_MATERIAIS_AGROTOXICOS_CULTURAS) of the pesticide in Codigo_Pesquisado, as the
+''' prescription screen hands it; the chosen crop's CD_ITEM goes back in Codigo_Pesquisado.
+''' </summary>
+Public Class frm_PesqMateriais_Agrotoxicos_Cultura
+    Inherits Pesquisa_Lista
+
+    Private Material As Long
+
+    Public Sub New()
+        MyBase.New("Pesquisa de Culturas do Agrotóxico", "CD_ITEM", "DS_CULTURA")
+    End Sub
+
+    Protected Overrides Function Consulta(ByRef Valores As List(Of Object)) As String
+        If IsNumeric(Codigo_Pesquisado) AndAlso CLng(Codigo_Pesquisado) > 0 Then Material = CLng(Codigo_Pesquisado)
+        Valores.Add(Material)
+        Return "SELECT * FROM DBO.TBL_MATERIAIS_AGROTOXICOS_CULTURAS WHERE CD_MATERIAL = ? ORDER BY CD_ITEM"
+    End Function
+
+    Protected Overrides Sub Devolver(ByVal Linha_Escolhida As DataGridViewRow)
+    End Sub
+End Class
+
+''' <summary>
+''' The open advances of the entity shown on the opener (its lbl_Cod) by current account
+''' (SEL_ENTIDADES_ADIANTAMENTOS: outflows minus inflows, accounts with a balance), in the
+''' current branch.
+''' </summary>
+Public Class frm_PesqAdiantamentos_Entidade
+    Inherits Pesquisa_Lista
+
+    Public Sub New()
+        MyBase.New("Adiantamentos da Entidade", "CD_CONTA_CORRENTE_ENTRADA", "DS_CONTA_CORRENTE_ENTRADA")
+    End Sub
+
+    Protected Overrides Function Consulta(ByRef Valores As List(Of Object)) As String
+        Dim Entidade = Valor_Chamou("lbl_Cod")
+        If Entidade = "" Then Return Nothing
+        Valores.AddRange({Codigo_Empresa, Codigo_Filial, CLng(Entidade)})
+        Return "SELECT CD_CONTA_CORRENTE_ENTRADA, CD_FILIAL, DS_CONTA_CORRENTE_ENTRADA, ABS(ISNULL(SUM(VL_SAIDA), 0) - ISNULL(SUM(VL_ENTRADA), 0)) AS VL_SALDO" &
+               " FROM DBO.SEL_ENTIDADES_ADIANTAMENTOS WHERE CD_EMPRESA = ? AND CD_FILIAL = ? AND CD_ENTIDADE = ?" &
+               " GROUP BY CD_CONTA_CORRENTE_ENTRADA, CD_FILIAL, DS_CONTA_CORRENTE_ENTRADA HAVING ISNULL(SUM(VL_SAIDA), 0) - ISNULL(SUM(VL_ENTRADA), 0) <> 0"
+    End Function
+
+    Protected Overrides Sub Devolver(ByVal Linha_Escolhida As DataGridViewRow)
+    End Sub
+End Class
+
+''' <summary>The ledger accounts generated for the entity shown on the opener (its lbl_Cod), in the company (SEL_ENTIDADES_CONTA_CONTABEIS).</summary>
+Public Class frm_PesqContas_Contabeis_Entidades
+    Inherits Pesquisa_Lista
+
+    Public Sub New()
+        MyBase.New("Contas Contábeis da Entidade", "CD_ENTIDADE", "CD_ENTIDADE")
+    End Sub
+
+    Protected Overrides Function Consulta(ByRef Valores As List(Of Object)) As String
+        Dim Entidade = Valor_Chamou("lbl_Cod")
+        If Entidade = "" Then Return Nothing
+        Valores.AddRange({CLng(Entidade), Codigo_Empresa})
+        Return "SELECT * FROM DBO.SEL_ENTIDADES_CONTA_CONTABEIS WHERE CD_ENTIDADE = ? AND CD_EMPRESA = ?"
+    End Function
+
+    Protected Overrides Sub Devolver(ByVal Linha_Escolhida As DataGridViewRow)
+    End Sub
+End Class
+
+''' <summary>
+''' The lots of the opener's product (its txt_Produto) that have stock in the branch
+''' (SEL_MATERIAIS_ESTOQUE_LOTES); the chosen lot goes to the opener's txt_Lote, which looks its
+''' name up.
+''' </summary>
+Public Class frm_PesqLotes_Estoque
+    Inherits Pesquisa_Lista
+
+    Public Sub New()
+        MyBase.New("Pesquisa de Lotes em Estoque", "CD_LOTE", "CD_LOTE")
+    End Sub
+
+    Protected Overrides ReadOnly Property Campo_Destino As String
+        Get
+            Return "Lote"
+        End Get
+    End Property
+
+    Protected Overrides Function Consulta(ByRef Valores As List(Of Object)) As String
+        Dim Produto = Valor_Chamou("txt_Produto")
+        If Produto = "" Then Return Nothing
+        Valores.AddRange({CLng(Produto), Codigo_Empresa, Codigo_Filial})
+        Return "SELECT * FROM DBO.SEL_MATERIAIS_ESTOQUE_LOTES WHERE CD_MATERIAL = ? AND CD_EMPRESA = ? AND CD_FILIAL = ? ORDER BY CD_LOTE"
+    End Function
+End Class
+
+''' <summary>The markup history (TBL_MATERIAIS_HISTORICO_MARKUP) of the product shown on the materials screen (its txt_Codigo), newest first.</summary>
+Public Class frm_PesqMateriais_Historico_Markup
+    Inherits Pesquisa_Lista
+
+    Public Sub New()
+        MyBase.New("Histórico de Markup do Produto", "CD_MATERIAL", "DS_MOTIVO")
+    End Sub
+
+    Protected Overrides Function Consulta(ByRef Valores As List(Of Object)) As String
+        Dim Produto = Valor_Chamou("txt_Codigo")
+        If Produto = "" Then Return Nothing
+        Valores.Add(CLng(Produto))
+        Return "SELECT * FROM DBO.TBL_MATERIAIS_HISTORICO_MARKUP WHERE CD_MATERIAL = ? ORDER BY DT_ATUALIZACAO DESC"
+    End Function
+
+    Protected Overrides Sub Devolver(ByVal Linha_Escolhida As DataGridViewRow)
+    End Sub
+End Class
+
+''' <summary>The history of the technical sheet (TBL_MATERIAIS_HISTORICO_FICHA_TECNICA) of the product shown on the opener (the materials screen's txt_Codigo, the technical sheet's ed_Material), newest first.</summary>
+Public Class frm_PesqMateriais_Historico_Ficha_Tecnica
+    Inherits Pesquisa_Lista
+
+    Public Sub New()
+        MyBase.New("Histórico da Ficha Técnica do Produto", "CD_MATERIAL_FICHA_TECNICA", "NR_DOCUMENTO")
+    End Sub
+
+    Protected Overrides Function Consulta(ByRef Valores As List(Of Object)) As String
+        Dim Produto = Valor_Chamou("txt_Codigo", "ed_Material")
+        If Produto = "" Then Return Nothing
+        Valores.Add(CLng(Produto))
+        Return "SELECT * FROM DBO.TBL_MATERIAIS_HISTORICO_FICHA_TECNICA WHERE CD_MATERIAL = ? ORDER BY DT_ATUALIZACAO DESC"
+    End Function
+
+    Protected Overrides Sub Devolver(ByVal Linha_Escolhida As DataGridViewRow)
+    End Sub
+End Class
+
+''' <summary>
+''' The CRM's e-mail accounts (TBL_CONTAS of the CRM database, on CnBanco_CRM, as the user's
+''' accesses screen validates them); the chosen account goes to its txt_Email_CRM / lbl_Email_CRM.
+''' </summary>
+Public Class frm_PesqConta_Email_CRM
+    Inherits Pesquisa_Lista
+
+    Public Sub New()
+        MyBase.New("Pesquisa de Contas de E-mail do CRM", "CD_CONTA", "DS_NOME_EXIBICAO")
+    End Sub
+
+    Protected Overrides ReadOnly Property Campo_Destino As String
+        Get
+            Return "Email_CRM"
+        End Get
+    End Property
+
+    Protected Overrides Function Consulta(ByRef Valores As List(Of Object)) As String
+        Return "SELECT CD_CONTA, DS_NOME_EXIBICAO FROM DBO.TBL_CONTAS ORDER BY DS_NOME_EXIBICAO"
+    End Function
+
+    Protected Overrides Function Ler_Linhas(ByVal Sql As String, ByVal Valores As List(Of Object)) As DataTable
+        Dim Rs As New ADODB.Recordset
+        Rs.CursorLocation = ADODB.CursorLocationEnum.adUseClient
+        Rs.Open(Sql, ConexaoBd.CnBanco_CRM, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+        Return Tabela_Recordset(Rs)
+    End Function
+End Class
+
+''' <summary>
+''' The branch's finished PDV sales (SEL_PDV, status 2); the chosen sale's coupon and printer go to
+''' the delivery check's txt_NrCupom and txt_Impressora, from which it loads the coupon.
+''' </summary>
+Public Class frm_PesqPDV
+    Inherits Pesquisa_Lista
+
+    Public Sub New()
+        MyBase.New("Pesquisa de Cupons Fiscais", "NR_CUPOM_FISCAL", "DS_ENTIDADE")
+    End Sub
+
+    Protected Overrides Function Consulta(ByRef Valores As List(Of Object)) As String
+        Valores.AddRange({Codigo_Empresa, Codigo_Filial})
+        Return "SELECT * FROM DBO.SEL_PDV WHERE CD_EMPRESA = ? AND CD_FILIAL = ? AND CD_STATUS = 2 ORDER BY NR_CUPOM_FISCAL DESC"
+    End Function
+
+    Protected Overrides Sub Devolver(ByVal Linha_Escolhida As DataGridViewRow)
+        If Chamou Is Nothing Then Exit Sub
+        Dim Cupom = Chamou.Controls.Find("txt_NrCupom", True).FirstOrDefault()
+        Dim Impressora = Chamou.Controls.Find("txt_Impressora", True).FirstOrDefault()
+        If Cupom IsNot Nothing Then Cupom.Text = Convert.ToString(Linha_Escolhida.Cells("NR_CUPOM_FISCAL").Value)
+        If Impressora IsNot Nothing Then Impressora.Text = Convert.ToString(Linha_Escolhida.Cells("CD_IMPRESSORA").Value)
+    End Sub
+End Class
+
+''' <summary>The branch's electronic content declarations (SEL_DCE); the DC-e screen loads the chosen CD_LANCAMENTO from Codigo_Pesquisado.</summary>
+Public Class frm_PesqDce
+    Inherits Pesquisa_Lista
+
+    Public Sub New()
+        MyBase.New("Pesquisa de Declarações de Conteúdo", "CD_LANCAMENTO", "CD_LANCAMENTO")
+    End Sub
+
+    Protected Overrides Function Consulta(ByRef Valores As List(Of Object)) As String
+        Valores.AddRange({Codigo_Empresa, Codigo_Filial})
+        Return "SELECT * FROM DBO.SEL_DCE WHERE CD_EMPRESA = ? AND CD_FILIAL = ? ORDER BY CD_LANCAMENTO DESC"
+    End Function
+
+    Protected Overrides Sub Devolver(ByVal Linha_Escolhida As DataGridViewRow)
+    End Sub
+End Class
