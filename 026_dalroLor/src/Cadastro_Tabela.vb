@@ -77,7 +77,7 @@ Public MustInherit Class Cadastro_Tabela
                 For Each Item In Campos
                     Dim Valor = Rs.Fields(Item.Key).Value
                     If TypeOf Item.Value Is ComboBox Then
-                        CType(Item.Value, ComboBox).SelectedIndex = If(IsDBNull(Valor), -1, CInt(Valor))
+                        CType(Item.Value, ComboBox).SelectedIndex = If(IsDBNull(Valor), -1, If(TypeOf Valor Is Boolean, If(CBool(Valor), 1, 0), CInt(Valor)))
                     Else
                         Item.Value.Text = If(IsDBNull(Valor), "", CStr(Valor))
                     End If

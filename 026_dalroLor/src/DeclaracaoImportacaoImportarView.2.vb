@@ -21,7 +21,7 @@ Partial Public Class DeclaracaoImportacaoImportarView
     ''' </summary>
     Private WithEvents barMenuSimilares As System.Windows.Forms.ContextMenuStrip
     Private WithEvents btnVincularProdutosSemelhantes As System.Windows.Forms.ToolStripMenuItem
-    Private WithEvents txtCMEDUF As System.Windows.Forms.TextBox
+    Friend WithEvents txtCMEDUF As System.Windows.Forms.TextBox
     Private WithEvents dgvPesquisa As System.Windows.Forms.DataGridView
     Private WithEvents bar_Menu_NFe As System.Windows.Forms.ContextMenuStrip
     Private WithEvents mnu_Destino_Compras As System.Windows.Forms.ToolStripMenuItem

@@ -82,7 +82,7 @@ Partial Public Class DeclaracaoImportacaoImportarView
 
 #Region "Declarações"
 
-    Private viewModel As DeclaracaoImportacaoImportarViewModel
+    Private viewModel As DeclaracaoImportacaoSelecaoDuimpViewModel
     Private _buscaMaterialServico As BuscaMaterialServico
     Private _entidadeServico As BuscaEntidadeServico
     Private _loteServico As LoteServico

@@ -457,7 +457,7 @@ Public Class DeclaracaoImportacaoSelecaoDuimpView
         End If
 
         ' The registered entity is matched by the operator's name, not by an identifier.
-        Dim entidadeFornecedor As Entidade = _buscaEntidadeServico.BuscarEntidadePorNome(operadorEstancgeiro.Nome)
+        Dim entidadeFornecedor As Mivorio.Empresarial.BD.Tabelas.Entidade = _buscaEntidadeServico.BuscarEntidadePorNome(operadorEstancgeiro.Nome)
 
         Dim paisFornecedor As Pais = _paisServico.BuscarPaisPorSigla(operadorEstancgeiro.CodigoPais)
 

@@ -3,10 +3,11 @@ Imports Mivorio.Empresarial.BD
 Imports Mivorio.Empresarial.Libraries
 Imports Mivorio.Empresarial.Repositorio
 Imports calviFen.DeclaracaoImportacao.Entities
+Imports dalroLor.Sistema.ViewModels
 
 
 Public Class DeclaracaoImportacaoSelecaoDuimpViewModel
-    Inherits AppViewModel
+    Inherits Mivorio.Empresarial.Design.ViewModels.AppViewModel
 
     Public Function ObterDIFromXml(ByVal xmlPath As String) As List(Of DeclaracaoImportacao)
 

@@ -3,6 +3,7 @@ Imports AutoMapper
 Imports Mivorio.Empresarial.Design
 Imports Mivorio.Empresarial.Design.ViewModels
 Imports Mivorio.Empresarial.Utilitarios
+Imports dalroLor.Sistema.ViewModels
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class DeclaracaoImportacaoView

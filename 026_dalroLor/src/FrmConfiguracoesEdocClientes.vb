@@ -18,7 +18,7 @@ Public Class frmConfiguracoesEdocClientes
 
     Dim Vetor_Dados_Atual(0) As String
     Dim Vetor_Dados_Anterior(0) As String
-    Private Repositorio As DBO.RepositorioBase
+    Private Repositorio As Mivorio.Empresarial.DBO.RepositorioBase
     Private codigoCategoriaBoleto As String
     Private codigoCategoriaDanfe As String
     Private codigoCategoriaXml As String

@@ -620,4 +620,75 @@ Partial Public Module Funcoes
 
 #End Region
 
+#Region "ACESSOS DO USUÁRIO"
+
+    ''' <summary>Tabela de acessos (do grupo do usuário, quando ele tem grupo, senão do usuário) e a coluna/valor que a filtra.</summary>
+    Private Function Tabela_Acessos_Usuario(ByVal Tipo As String, ByRef Coluna As String, ByRef Codigo As Long) As String
+        If IsNumeric(Cod_Grupo_Usuario) Then
+            Coluna = "CD_GRUPO" : Codigo = CLng(Cod_Grupo_Usuario)
+            Return "TBL_USUARIOS_GRUPO_ACESSOS_" & Tipo
+        End If
+        Coluna = "CD_USUARIO" : Codigo = Codigo_Usuario
+        Return "TBL_USUARIOS_ACESSOS_" & Tipo
+    End Function
+
+    ''' <summary>True quando o usuário (ou o seu grupo) tem acesso à empresa; sem empresas cadastradas para ele o acesso é livre.</summary>
+    Public Function Verifica_Acesso_Empresa(ByVal Cod_Empresa As Object) As Boolean
+        Return Verifica_Acesso("EMPRESAS", "CD_EMPRESA", Cod_Empresa)
+    End Function
+
+    ''' <summary>True quando o usuário (ou o seu grupo) tem acesso à filial; sem filiais cadastradas para ele o acesso é livre.</summary>
+    Public Function Verifica_Acesso_Filial(ByVal Cod_Filial As Object) As Boolean
+        Return Verifica_Acesso("FILIAIS", "CD_FILIAL", Cod_Filial)
+    End Function
+
+    ''' <summary>
+    ''' Condição (sem " AND") com as filiais a que o usuário (ou o seu grupo) tem acesso, em lista
+    ''' ("CD_FILIAL IN (1, 3)"); "" quando ele não tem filiais cadastradas (acesso livre).
+    ''' </summary>
+    Public Function Verifica_Acesso_Filial() As String
+        Try
+            Dim Coluna As String = "", Codigo As Long
+            Dim Tabela As String = Tabela_Acessos_Usuario("FILIAIS", Coluna, Codigo)
+            Dim Filiais As New List(Of String)
+            Dim Tb As ADODB.Recordset = Executar_Consulta("SELECT CD_FILIAL FROM DBO." & Tabela & " WHERE " & Coluna & " = ?", Codigo)
+            While Not Tb.EOF
+                Filiais.Add(CStr(CLng(Tb.Fields("CD_FILIAL").Value)))
+                Tb.MoveNext()
+            End While
+            Tb.Close()
+            Return If(Filiais.Count = 0, "", "CD_FILIAL IN (" & String.Join(", ", Filiais) & ")")
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, "", ex)
+            Return ""
+        End Try
+    End Function
+
+    Private Function Verifica_Acesso(ByVal Tipo As String, ByVal Campo As String, ByVal Valor As Object) As Boolean
+        Try
+            If Not IsNumeric(Valor) Then Return False
+            Dim Coluna As String = "", Codigo As Long
+            Dim Tabela As String = Tabela_Acessos_Usuario(Tipo, Coluna, Codigo)
+            If CLng(Busca_Valor_Parametros("SELECT COUNT(*) FROM DBO." & Tabela & " WHERE " & Coluna & " = ?", Codigo)) = 0 Then Return True
+            Return CLng(Busca_Valor_Parametros("SELECT COUNT(*) FROM DBO." & Tabela & " WHERE " & Coluna & " = ? AND " & Campo & " = ?", Codigo, CLng(Valor))) > 0
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, "", ex)
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>True quando a cidade da entidade é do exterior (TBL_ENDERECO_CIDADES.X_ESTRANGEIRA).</summary>
+    Public Function verificaEntidadeEstrangeira(ByVal Cod_Entidade As Object) As Boolean
+        Try
+            If Not IsNumeric(Cod_Entidade) Then Return False
+            Dim Estrangeira As Object = Busca_Valor_Parametros("SELECT C.X_ESTRANGEIRA FROM DBO.TBL_ENTIDADES E INNER JOIN DBO.TBL_ENDERECO_CIDADES C ON C.CD_CIDADE = E.CD_CIDADE WHERE E.CD_ENTIDADE = ?", CLng(Cod_Entidade))
+            Return Estrangeira IsNot Nothing AndAlso CBool(Estrangeira)
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, "", ex)
+            Return False
+        End Try
+    End Function
+
+#End Region
+
 End Module

@@ -80,7 +80,7 @@ Public MustInherit Class Pesquisa_Lista
         Return ""
     End Function
 
-    Private Sub Pesquisa_Lista_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+    Private Sub Pesquisa_Lista_Load(sender As Object, e As EventArgs) Handles Me.Load
         Nome_Chamou = If(String.IsNullOrEmpty(frm_Nome), If(frm_Chamou, ""), frm_Nome)
         Chamou = Application.OpenForms.Cast(Of Form)().Where(Function(f) f IsNot Me AndAlso f.Name <> "" AndAlso Nome_Chamou.StartsWith(f.Name)).
                  OrderByDescending(Function(f) f.Name.Length).FirstOrDefault()

@@ -265,3 +265,84 @@ Public Class frm_PesqDce
     Protected Overrides Sub Devolver(ByVal Linha_Escolhida As DataGridViewRow)
     End Sub
 End Class
+
+''' <summary>
+''' The advance payments of the customer of the opener (SEL_ENTIDADES_PAGAMENTOS_ANTECIPADOS: its
+''' txtCliente or lbl_Cod). Opened from an invoice's advances (its txtLancamento), it lists the
+''' customer's advances not yet used, and the chosen one is linked to the invoice (CD_LCTO_SAIDA,
+''' X_BAIXADO), as unlinking clears them; totalAdicionado is what the invoice already uses.
+''' </summary>
+Public Class frm_PesqPagamentosAntecipados_Entidade
+    Inherits Pesquisa_Lista
+
+    ''' <summary>The advances already linked to the invoice, shown with the list.</summary>
+    Public totalAdicionado As Decimal
+
+    Public Sub New()
+        MyBase.New("Pagamentos Antecipados do Cliente", "CD_LCTO_TRANSFERENCIA", "DT_LANCAMENTO")
+    End Sub
+
+    Protected Overrides Function Consulta(ByRef Valores As List(Of Object)) As String
+        Dim Cliente = Valor_Chamou("txtCliente", "lbl_Cod")
+        If Cliente = "" Then Return Nothing
+        Valores.Add(CLng(Cliente))
+        Me.Text = "Pagamentos Antecipados do Cliente - Já Vinculado: " & Format(totalAdicionado, "#,##0.00")
+        Dim Nota = Valor_Chamou("txtLancamento")
+        Return "SELECT * FROM DBO.SEL_ENTIDADES_PAGAMENTOS_ANTECIPADOS WHERE CD_ENTIDADE = ?" &
+               If(Nota = "", "", " AND CD_LCTO_SAIDA IS NULL AND X_BAIXADO = 0") & " ORDER BY DT_LANCAMENTO DESC"
+    End Function
+
+    Protected Overrides Sub Devolver(ByVal Linha_Escolhida As DataGridViewRow)
+        Dim Nota = Valor_Chamou("txtLancamento")
+        If Nota = "" Then Exit Sub
+        Executar_Consulta("UPDATE DBO.TBL_ENTIDADES_PAGAMENTOS_ANTECIPADOS SET CD_LCTO_SAIDA = ?, X_BAIXADO = 1 WHERE CD_LCTO_TRANSFERENCIA = ?",
+                          CLng(Nota), CLng(Linha_Escolhida.Cells("CD_LCTO_TRANSFERENCIA").Value))
+    End Sub
+End Class
+
+''' <summary>
+''' The sales invoices generated for the contract of the row chosen on the contracts' invoicing
+''' screen (its dgv_Contratos), from TBL_CONTRATOS_GESTAO_NOTAS with the invoice's data.
+''' </summary>
+Public Class frm_PesqContratos_Gestao_NF_Vinculadas
+    Inherits Pesquisa_Lista
+
+    Public Sub New()
+        MyBase.New("Notas Fiscais Vinculadas ao Contrato", "CD_LANCAMENTO", "DS_CLIENTE")
+    End Sub
+
+    Protected Overrides Function Consulta(ByRef Valores As List(Of Object)) As String
+        Dim Grade_Contratos = If(Chamou Is Nothing, Nothing, TryCast(Chamou.Controls.Find("dgv_Contratos", True).FirstOrDefault(), DataGridView))
+        If Grade_Contratos Is Nothing OrElse Grade_Contratos.CurrentRow Is Nothing OrElse Not IsNumeric(Grade_Contratos.CurrentRow.Cells("CD_CONTRATO").Value) Then Return Nothing
+        Valores.Add(CLng(Grade_Contratos.CurrentRow.Cells("CD_CONTRATO").Value))
+        Return "SELECT F.CD_LANCAMENTO, F.NR_DOCUMENTO, F.DT_EMISSAO, F.DS_CLIENTE, F.VL_TOTAL FROM DBO.TBL_CONTRATOS_GESTAO_NOTAS N" &
+               " INNER JOIN DBO.SEL_NOTAS_FATURAMENTO F ON F.CD_LANCAMENTO = N.CD_LANCAMENTO_FATURAMENTO WHERE N.CD_CONTRATO = ? ORDER BY F.DT_EMISSAO DESC"
+    End Function
+
+    Protected Overrides Sub Devolver(ByVal Linha_Escolhida As DataGridViewRow)
+    End Sub
+End Class
+
+''' <summary>
+''' The history of situations (TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS_HISTORICO) of the instalment
+''' chosen in the settlement screen's receivables grid (its _CD_LANCAMENTO and NR_PARCELA), newest first.
+''' </summary>
+Public Class frm_PesqFinanceiro_Titulos_AReceber_Parcelas_Historico
+    Inherits Pesquisa_Lista
+
+    Public Sub New()
+        MyBase.New("Histórico de Situações da Parcela", "NR_PARCELA", "DS_SITUACAO")
+    End Sub
+
+    Protected Overrides Function Consulta(ByRef Valores As List(Of Object)) As String
+        Dim Titulos = If(Chamou Is Nothing, Nothing, TryCast(Chamou.Controls.Find("dgv_Contas_AReceber", True).FirstOrDefault(), DataGridView))
+        If Titulos Is Nothing OrElse Titulos.CurrentRow Is Nothing Then Return Nothing
+        Valores.Add(CLng(Titulos.CurrentRow.Cells("_CD_LANCAMENTO").Value))
+        Valores.Add(CLng(Titulos.CurrentRow.Cells("NR_PARCELA").Value))
+        Return "SELECT H.CD_LANCAMENTO, H.NR_PARCELA, H.DT_ATUALIZOU_SITUACAO, H.DS_SITUACAO, U.DS_LOGIN FROM DBO.TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS_HISTORICO H" &
+               " LEFT JOIN DBO.TBL_USUARIOS U ON U.CD_CODUSUARIO = H.CD_USUARIO WHERE H.CD_LANCAMENTO = ? AND H.NR_PARCELA = ? ORDER BY H.DT_ATUALIZOU_SITUACAO DESC"
+    End Function
+
+    Protected Overrides Sub Devolver(ByVal Linha_Escolhida As DataGridViewRow)
+    End Sub
+End Class

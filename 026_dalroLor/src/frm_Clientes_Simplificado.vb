@@ -212,7 +212,7 @@ Partial Public Class frm_Clientes_Simplificado
     ''' A Private event can be raised and handled only inside this class; code outside it cannot add
     ''' handlers.
     ''' </summary>
-    Private Event ObterDadosCliente As ObterDadosClienteEventHandler
+    Public Event ObterDadosCliente As ObterDadosClienteEventHandler
 
 #End Region
 

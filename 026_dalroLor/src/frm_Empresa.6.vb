@@ -43,18 +43,18 @@ Partial Public Class frm_Empresa
                     ' With no row the error icon is set and e.Cancel keeps focus here until an
                     ' existing code is typed or the text stops being numeric.
                     If .RecordCount = 0 Then
-                        Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Contabil_Tarifa_TEF, "Nenhuma Registro com este Código.", Windows.Forms.ErrorIconAlignment.MiddleLeft)
+                        Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Contabil_Tarifa_TEF, "Nenhuma Registro com este Código.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
                     Else
                         lbl_Conta_Contabil_Tarifa_TEF.Text = .Fields("DS_CONTA").Value
-                        Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Contabil_Tarifa_TEF, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
+                        Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Contabil_Tarifa_TEF, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                     End If
                     .Close()
                 End With
                 rst_Pesq = Nothing
             Else
                 lbl_Conta_Contabil_Tarifa_TEF.Text = ""
-                Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Contabil_Tarifa_TEF, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
+                Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Contabil_Tarifa_TEF, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
             End If
         Catch ex As Exception
             ' Errors are reported here and not rethrown. e.Cancel stays False unless it was
@@ -128,18 +128,18 @@ Partial Public Class frm_Empresa
                     Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rst_Pesq, vsSql)
                     vsSql = ""
                     If .RecordCount = 0 Then
-                        Provider_Erro(frm_Principal.ErrorProvider, txt_Historico_Tarifa_TEF, "Nenhum Registro com este Código.", Windows.Forms.ErrorIconAlignment.MiddleLeft)
+                        Provider_Erro(frm_Principal.ErrorProvider, txt_Historico_Tarifa_TEF, "Nenhum Registro com este Código.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
                     Else
                         lbl_Historico_Tarifa_TEF.Text = .Fields("DS_HISTORICO").Value
-                        Provider_Erro(frm_Principal.ErrorProvider, txt_Historico_Tarifa_TEF, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
+                        Provider_Erro(frm_Principal.ErrorProvider, txt_Historico_Tarifa_TEF, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                     End If
                     .Close()
                 End With
                 rst_Pesq = Nothing
             Else
                 lbl_Historico_Tarifa_TEF.Text = ""
-                Provider_Erro(frm_Principal.ErrorProvider, txt_Historico_Tarifa_TEF, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
+                Provider_Erro(frm_Principal.ErrorProvider, txt_Historico_Tarifa_TEF, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
             End If
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
@@ -180,13 +180,13 @@ Partial Public Class frm_Empresa
                 ' Only the lower bound of 9 characters is checked here. For example, "12345678"
                 ' keeps focus with the error, while "123456789" passes.
                 If Len(txt_Gerar_Codigo_Barras_EAN_Conforme_Prefixo.Text) < 9 Then
-                    Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Gerar_Codigo_Barras_EAN_Conforme_Prefixo, "É Obrigatório Informar o Prefixo com 9 Digitos para o Código de Barras.", Windows.Forms.ErrorIconAlignment.MiddleLeft)
+                    Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Gerar_Codigo_Barras_EAN_Conforme_Prefixo, "É Obrigatório Informar o Prefixo com 9 Digitos para o Código de Barras.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                     e.Cancel = True
                 Else
-                    Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Gerar_Codigo_Barras_EAN_Conforme_Prefixo, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
+                    Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Gerar_Codigo_Barras_EAN_Conforme_Prefixo, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                 End If
             Else
-                Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Gerar_Codigo_Barras_EAN_Conforme_Prefixo, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
+                Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Gerar_Codigo_Barras_EAN_Conforme_Prefixo, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
             End If
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
@@ -428,13 +428,13 @@ Partial Public Class frm_Empresa
             lblCentroCusto.Text = retornarValorConsulta(Of String)(String.Format("SELECT DS_CENTRO_CUSTO FROM TBL_CUSTOS_CENTRO_CUSTOS WHERE CD_CENTRO_CUSTO = {0} AND CD_EMPRESA = {1} AND X_ATIVO = 1", txtCentroCusto.Text, Codigo_Empresa), String.Empty, False)
 
             If String.IsNullOrEmpty(lblCentroCusto.Text) Then
-                Call Provider_Erro(frm_Principal.ErrorProvider, txtCentroCusto, "Nenhum Registro com este Código.", Windows.Forms.ErrorIconAlignment.MiddleLeft)
+                Call Provider_Erro(frm_Principal.ErrorProvider, txtCentroCusto, "Nenhum Registro com este Código.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                 e.Cancel = True
             Else
-                Call Provider_Erro(frm_Principal.ErrorProvider, txtCentroCusto, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
+                Call Provider_Erro(frm_Principal.ErrorProvider, txtCentroCusto, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
             End If
         Else
-            Call Provider_Erro(frm_Principal.ErrorProvider, txtCentroCusto, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
+            Call Provider_Erro(frm_Principal.ErrorProvider, txtCentroCusto, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
             lblCentroCusto.Text = ""
         End If
     End Sub

@@ -10,7 +10,7 @@ Imports Mivorio.Empresarial.Negocios
 Imports Mivorio.Empresarial.Negocios.Financeiro
 Imports Mivorio.Empresarial.Negocios.Produtos
 Imports Mivorio.Empresarial.Repositorio
-Imports Mivorio.Empresarial.Repositorio.Empresa
+Imports Mivorio.Empresarial.Repositorio.ConfiguracoesEmpresa
 Imports Mivorio.Empresarial.Repositorio.Financeiro
 Imports Mivorio.Empresarial.Repositorio.Usuarios
 Imports Mivorio.Empresarial.UI

@@ -7,7 +7,7 @@ Imports Mivorio.Empresarial.Dominio.Entidades
 Imports Mivorio.Empresarial.Entities.Financeiro
 Imports Mivorio.Empresarial.Repositorio
 Imports Mivorio.Empresarial.Repositorio.Contabilidade
-Imports Mivorio.Empresarial.Repositorio.Empresa
+Imports Mivorio.Empresarial.Repositorio.ConfiguracoesEmpresa
 Imports Mivorio.Empresarial.Repositorio.Financeiro
 Imports Mivorio.Empresarial.Servico.Contabilizacao
 

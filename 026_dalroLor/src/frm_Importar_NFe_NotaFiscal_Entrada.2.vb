@@ -58,7 +58,7 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
     Dim utilizarCodigoInternoImportacaoXML As Boolean = True
     Dim validarFiliaisCarteiraPagamento As Boolean = False
 
-    Dim repositorio As New DBO.RepositorioBase
+    Dim repositorio As New Mivorio.Empresarial.DBO.RepositorioBase
     Dim MaterialRepositorio As New MaterialRepositorio(Mivorio.Empresarial.DBO.RepositorioBaseEmpresarial.ObterInstancia)
     Dim AlmoxarifadoRepositorio As New AlmoxarifadoRepositorio
     ''' <summary>

@@ -255,8 +255,8 @@ Partial Public Class frm_Importar_NFe_Outras_Notas
 
         ' Only these two intermediary types look up the acquirer entity. Any other type leaves the
         ' code at 0, which is written as NULL.
-        Dim adquirenteEncomendanteTerceiro As Boolean? = declaracao.TipoIntermedio = TipoIntermedio.AdquirenteEncomendanteTerceiro
-        Dim adquirenteEncomendantePropriaContaOrdem As Boolean? = declaracao.TipoIntermedio = TipoIntermedio.AdquirenteEncomendantePropriaContaOrdem
+        Dim adquirenteEncomendanteTerceiro As Boolean? = declaracao.TipoIntermedio = TipoIntermedio.Encomenda
+        Dim adquirenteEncomendantePropriaContaOrdem As Boolean? = declaracao.TipoIntermedio = TipoIntermedio.ContaOrdem
 
 
         If adquirenteEncomendanteTerceiro = True OrElse adquirenteEncomendantePropriaContaOrdem = True Then

@@ -250,7 +250,7 @@ Partial Public Class frm_Impressao_Coletiva_Notas_Fiscais
 
 	Private Sub cmb_Nome_Arquivos_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmb_Nome_Arquivos.SelectedValueChanged
 		' Selecting a file moves focus to the next control.
-		Windows.Forms.SendKeys.Send("{TAB}")
+		System.Windows.Forms.SendKeys.Send("{TAB}")
 	End Sub
 
 #End Region

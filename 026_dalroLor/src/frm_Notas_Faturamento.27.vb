@@ -171,7 +171,7 @@ Partial Public Class frm_Notas_Faturamento
 
                     Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Name, 0, tb1, Ds_Where)
 
-                    Ds_Where = Empty
+                    Ds_Where = ""
 
                     frm_Principal.st_Status.Text = "Aguarde... Gerando Número do Lote NFS-e."
                     System.Windows.Forms.Application.DoEvents()

@@ -13,7 +13,7 @@ Imports Mivorio.Empresarial.Negocios.Fcp
 Imports Mivorio.Empresarial.Negocios.Fcp.Enum
 Imports Mivorio.Empresarial.Negocios.ReformaTributaria
 Imports Mivorio.Empresarial.Negocios.ReformaTributaria.Enum
-Imports Mivorio.Empresarial.Repositorio.Empresa
+Imports Mivorio.Empresarial.Repositorio.ConfiguracoesEmpresa
 Imports Mivorio.Empresarial.Repositorio.FilialRepositorio
 Imports Mivorio.Empresarial.Repositorio.Faturamentos
 Imports Mivorio.Empresarial.Utilitarios.Enums

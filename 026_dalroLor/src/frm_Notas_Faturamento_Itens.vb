@@ -9,7 +9,7 @@ Imports Mivorio.Empresarial.Negocios.Faturamento.ImpostosFaturamento
 Imports Mivorio.Empresarial.Negocios.Cadastros
 Imports Mivorio.Empresarial.Negocios.Faturamento
 Imports Mivorio.Empresarial.Utilitarios.Extensoes.Excecoes
-Imports Mivorio.Empresarial.Repositorio.Empresa
+Imports Mivorio.Empresarial.Repositorio.ConfiguracoesEmpresa
 Imports Mivorio.Empresarial.Utilitarios
 Imports Mivorio.Empresarial.Negocios.ReformaTributaria
 Imports Mivorio.Empresarial.Negocios.Contabilidade
@@ -147,7 +147,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
     ''' </summary>
     Private _faturamentoRepositorio As Mivorio.Empresarial.Repositorio.Faturamentos.FaturamentoRepositorio
     Private _bancoContexto As Mivorio.Empresarial.BD.BancoContexto
-    Private _empresaRepositorio As Mivorio.Empresarial.Repositorio.Empresa.EmpresaRepositorio
+    Private _empresaRepositorio As Mivorio.Empresarial.Repositorio.ConfiguracoesEmpresa.EmpresaRepositorio
     Private _estoqueServico As Mivorio.Empresarial.Negocios.Estoque.EstoqueServico
     Private _faturamentoServicoBusca As Mivorio.Empresarial.Repositorio.Faturamentos.FaturamentoServicoBusca
     Private _classificacaoTributariaServico As Mivorio.Empresarial.Negocios.Contabilidade.ClassificacaoTributariaServico

@@ -13,7 +13,7 @@ Imports Mivorio.Empresarial.Utilitarios.Enums.Faturamento
 Imports Mivorio.Empresarial.Utilitarios.Enums.Materiais
 Imports Mivorio.Empresarial.Utilitarios.Extensoes
 Imports Mivorio.Empresarial.Servico.DocumentosEdoc
-Imports Mivorio.Empresarial.Repositorio.Empresa
+Imports Mivorio.Empresarial.Repositorio.ConfiguracoesEmpresa
 Imports System.Windows.Controls.Primitives
 
 Partial Public Class frm_Notas_Faturamento_Simplificado

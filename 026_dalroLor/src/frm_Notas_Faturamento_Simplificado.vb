@@ -25,7 +25,7 @@ Imports Mivorio.Empresarial.Repositorio.Materiais
 Imports Mivorio.Empresarial.Repositorio.Cadastros
 Imports Mivorio.Empresarial.Utilitarios
 Imports Mivorio.Empresarial.Utilitarios.Enums.Faturamento
-Imports Mivorio.Empresarial.Repositorio.Empresa
+Imports Mivorio.Empresarial.Repositorio.ConfiguracoesEmpresa
 Imports Mivorio.Empresarial.IntegracaoTalroLix.Entidades
 Imports Mivorio.Empresarial.Negocios.Contabilidade
 

@@ -19,7 +19,7 @@ Imports Mivorio.Empresarial.Design.ViewModels
 Imports Mivorio.Empresarial.Repositorio.Faturamentos
 Imports Mivorio.Empresarial.Repositorio.Cadastros
 Imports Mivorio.Empresarial.Repositorio.Padroes
-Imports Mivorio.Empresarial.Repositorio.Empresa
+Imports Mivorio.Empresarial.Repositorio.ConfiguracoesEmpresa
 Partial Public Class frm_Orcamentos
     Inherits System.Windows.Forms.Form
 

@@ -123,7 +123,7 @@ Partial Public Class frm_Orcamentos
 
     Public X_Usa_Desconto_Valor As Boolean = False
 
-    Private Repositorio As New DBO.RepositorioBase
+    Private Repositorio As New Mivorio.Empresarial.DBO.RepositorioBase
     Private _codigoItemEnderecoEntrega As Integer = 0
 
     Dim ClienteAtivo As Boolean = True

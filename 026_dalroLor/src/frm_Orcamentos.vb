@@ -230,7 +230,7 @@ Partial Public Class frm_Orcamentos
     Private _orcamentoServico As Mivorio.Empresarial.Negocios.Faturamento.Orcamento.OrcamentoServico
     Private _buscaOrcamentoServico As Mivorio.Empresarial.Repositorio.Faturamentos.Orcamentos.BuscaOrcamentoServico
     Private _buscaConfiguracaoPadrao As BuscarConfiguracaoPadraoSistemaServico
-    Private _empresaRepositorio As Mivorio.Empresarial.Repositorio.Empresa.EmpresaRepositorio
+    Private _empresaRepositorio As Mivorio.Empresarial.Repositorio.ConfiguracoesEmpresa.EmpresaRepositorio
     Private _contexto As Mivorio.Empresarial.BD.BancoContexto
 
     ''' <summary>

@@ -11,7 +11,7 @@ Imports Mivorio.Empresarial.Negocios.Faturamento.Validacoes
 Imports Mivorio.Empresarial.Negocios.Fcp
 Imports Mivorio.Empresarial.Negocios.ReformaTributaria
 Imports Mivorio.Empresarial.Repositorio
-Imports Mivorio.Empresarial.Repositorio.Empresa
+Imports Mivorio.Empresarial.Repositorio.ConfiguracoesEmpresa
 Imports Mivorio.Empresarial.Repositorio.Faturamentos
 Imports Mivorio.Empresarial.Repositorio.Faturamentos.Orcamentos
 Imports Mivorio.Empresarial.Repositorio.Financeiro

@@ -2,7 +2,7 @@ Imports ADODB
 Imports Mivorio.Empresarial.Repositorio.Materiais
 Imports Mivorio.Empresarial.DBO
 Imports Mivorio.Empresarial.Repositorio.Usuarios
-Imports Mivorio.Empresarial.Repositorio.Empresa
+Imports Mivorio.Empresarial.Repositorio.ConfiguracoesEmpresa
 Imports Mivorio.Empresarial.Repositorio.Lote
 Imports Microsoft.Web.WebView2.Core
 Imports System.Windows.Forms.VisualStyles.VisualStyleElement.Tab

@@ -4,6 +4,10 @@ Imports System.Data
 Imports System.Reflection
 
 Partial Public Class frm_Orcamentos_Servicos
+
+    ' Decimal places of quantities and unit prices, from the branch settings read at start.
+    Private Numero_Casas_Decimais_Quantidade As Integer = 2
+    Private Numero_Casas_Decimais_Vl_Unitario As Integer = 2
     '//=============================================================================
     '//ROTINA...........: Formata_Campos
     '//DESCRIÇÃO........: Rotina para formatar os campos da tela.

@@ -2,7 +2,8 @@ Imports System.Reflection
 
 ''' <summary>
 ''' The added costs of production orders (TBL_ORDEM_PRODUCAO_CUSTO_AGREGADO): the cost's name and
-''' the debit and credit accounts it is posted to, picked through the chart-of-accounts search.
+''' the debit and credit accounts it is posted to, picked through the chart-of-accounts search, and
+''' the products it applies to.
 ''' </summary>
 Public Class frm_Ordem_Producao_Custos_Agregados
     Inherits Cadastro_Tabela
@@ -14,12 +15,14 @@ Public Class frm_Ordem_Producao_Custos_Agregados
     Friend WithEvents txtCodigoContabilCredito As New TextBox With {.Name = "txtCodigoContabilCredito", .Width = 90}
     Friend WithEvents btn_Conta_Credito As New Button With {.Name = "btn_Conta_Credito", .Text = "...", .Width = 30}
     Friend WithEvents lbl_Conta_Credito As New Label With {.Name = "lbl_Conta_Credito", .AutoSize = True}
+    Friend WithEvents btn_Produtos As New Button With {.Name = "btn_Produtos", .Text = "Produtos do Custo", .AutoSize = True}
 
     Public Sub New()
         MyBase.New("Custos Agregados da Ordem de Produção", "TBL_ORDEM_PRODUCAO_CUSTO_AGREGADO", "CD_CUSTO", "DS_CUSTO")
         Campo("Descrição", "DS_CUSTO", txt_Custo)
         Campo("Conta Contábil Débito", "CD_CONTA_DEBITO", txtCodigoContabilDebito, btn_Conta_Debito, lbl_Conta_Debito)
         Campo("Conta Contábil Crédito", "CD_CONTA_CREDITO", txtCodigoContabilCredito, btn_Conta_Credito, lbl_Conta_Credito)
+        Linha(pnl_Campos, "", btn_Produtos)
     End Sub
 
     ''' <summary>The code field, under the name the change log reads.</summary>
@@ -52,6 +55,11 @@ Public Class frm_Ordem_Producao_Custos_Agregados
     Private Sub btn_Conta_Credito_Click(sender As Object, e As EventArgs) Handles btn_Conta_Credito.Click
         frm_Nome = Me.Name & "_Credito"
         Centra_Pesquisa(frm_PesqContabil_Plano_Contas, "frm_Contabil_Plano_Contas", False, False)
+    End Sub
+
+    ''' <summary>The products the cost shown applies to (frm_Ordem_Producao_Custos_Agregados_Itens).</summary>
+    Private Sub btn_Produtos_Click(sender As Object, e As EventArgs) Handles btn_Produtos.Click
+        If IsNumeric(lbl_Cod.Text) Then Centra_Detalhamento_Sem_Maximizar(frm_Ordem_Producao_Custos_Agregados_Itens, 6)
     End Sub
 
     Private Sub Contas_Validated(sender As Object, e As EventArgs) Handles txtCodigoContabilDebito.Validated, txtCodigoContabilCredito.Validated

@@ -1,6 +1,6 @@
 Imports Ninject
 Imports Mivorio.Empresarial.Bibliotecas.FuncoesX
-Imports Mivorio.Empresarial.Repositorio.Empresa
+Imports Mivorio.Empresarial.Repositorio.ConfiguracoesEmpresa
 Imports Mivorio.Empresarial.Repositorio.Faturamentos
 Imports Mivorio.Empresarial.Repositorio.Materiais
 Imports Mivorio.Empresarial.DBO

@@ -13,7 +13,7 @@ Imports Mivorio.Empresarial.Negocios.Fcp
 Imports Mivorio.Empresarial.Negocios.ReformaTributaria
 Imports Mivorio.Empresarial.Repositorio.Cadastros
 Imports Mivorio.Empresarial.Repositorio.Contabilidade
-Imports Mivorio.Empresarial.Repositorio.Empresa
+Imports Mivorio.Empresarial.Repositorio.ConfiguracoesEmpresa
 Imports Mivorio.Empresarial.Repositorio.Faturamentos
 Imports Mivorio.Empresarial.Repositorio.Faturamentos.OutrasNotas
 Imports Mivorio.Empresarial.Repositorio.Materiais

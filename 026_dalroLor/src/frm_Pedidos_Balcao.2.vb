@@ -94,7 +94,7 @@ Partial Public Class frm_Pedidos_Balcao
     Private PercentualImpostoSeletivo As Decimal = 0D
     Private PercentualCompraGovernamental As Decimal = 0D
     Private AlmoxarifadoRepositorio As New Materiais.AlmoxarifadoRepositorio
-    Private Repositorio As New DBO.RepositorioBase
+    Private Repositorio As New Mivorio.Empresarial.DBO.RepositorioBase
     ''' <summary>
     ''' ReadOnly: bound once at construction and shared by every material lookup on this form.
     ''' </summary>

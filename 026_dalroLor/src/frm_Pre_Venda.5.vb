@@ -40,7 +40,7 @@ Partial Public Class frm_Pre_Venda
     Private _reformaTributariaServico As ReformaTributariaServico
     Private _classificacaoTributariaServico As ClassificacaoTributariaServico
 
-    Private Repositorio As DBO.RepositorioBase
+    Private Repositorio As Mivorio.Empresarial.DBO.RepositorioBase
 
 #End Region
 

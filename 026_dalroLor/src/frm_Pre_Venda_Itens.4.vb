@@ -229,7 +229,7 @@ Partial Public Class frm_Pre_Venda_Itens
             ' Load runs before Shown, so these repositories and the lot service exist before any
             ' product validation or Novo call.
             _faturamentoConfiguracao = New Mivorio.Empresarial.Repositorio.Faturamentos.FaturamentoRepositorio(RepositorioBaseEmpresarial.ObterInstancia)
-            _empresaRepositorio = New Mivorio.Empresarial.Repositorio.Empresa.EmpresaRepositorio(RepositorioBaseEmpresarial.ObterInstancia)
+            _empresaRepositorio = New Mivorio.Empresarial.Repositorio.ConfiguracoesEmpresa.EmpresaRepositorio(RepositorioBaseEmpresarial.ObterInstancia)
             _materialRepositorio = New Mivorio.Empresarial.Repositorio.Materiais.MaterialRepositorio(RepositorioBaseEmpresarial.ObterInstancia)
             _loteServico = New Mivorio.Empresarial.Negocios.Estoque.LoteServico(_contexto, RepositorioBaseEmpresarial.ObterInstancia(), Variaveis.Codigo_Empresa, Variaveis.Codigo_Filial, Mivorio.Empresarial.Negocios.Fcp.Enum.OrigemLancamento.PreVenda)
 

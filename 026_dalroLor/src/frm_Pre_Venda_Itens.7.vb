@@ -1,7 +1,7 @@
 Imports System.ComponentModel
 Imports Mivorio.Empresarial.Entities.Materiais
 Imports Mivorio.Empresarial.Negocios
-Imports Mivorio.Empresarial.Repositorio.Empresa
+Imports Mivorio.Empresarial.Repositorio.ConfiguracoesEmpresa
 Imports Mivorio.Empresarial.Repositorio.Faturamentos
 Imports Mivorio.Empresarial.Repositorio.Materiais
 

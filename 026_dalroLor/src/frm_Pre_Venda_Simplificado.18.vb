@@ -5,7 +5,7 @@ Imports Mivorio.Empresarial.Negocios.Faturamento
 Imports Mivorio.Empresarial.Repositorio.Materiais
 Imports Mivorio.Empresarial.Repositorio.Faturamentos
 Imports Mivorio.Empresarial.Utilitarios
-Imports Mivorio.Empresarial.Repositorio.Empresa
+Imports Mivorio.Empresarial.Repositorio.ConfiguracoesEmpresa
 
 Partial Public Class frm_Pre_Venda_Simplificado
     Inherits System.Windows.Forms.Form

@@ -12,7 +12,7 @@ Imports AutoMapper
 Imports Mivorio.Empresarial.Negocios.Estoque
 Imports Mivorio.Empresarial.Negocios.Contabilidade
 Imports Mivorio.Empresarial.Repositorio.Faturamentos
-Imports Mivorio.Empresarial.Repositorio.Empresa
+Imports Mivorio.Empresarial.Repositorio.ConfiguracoesEmpresa
 Imports Mivorio.Empresarial.Repositorio.Materiais
 Imports Mivorio.Empresarial.Entities.Estoque
 Imports Mivorio.Empresarial.Entities.Telas

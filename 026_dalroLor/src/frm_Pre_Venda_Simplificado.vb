@@ -12,7 +12,7 @@ Imports Mivorio.Empresarial.Negocios.Estoque
 Imports Mivorio.Empresarial.Negocios.Faturamento
 Imports Mivorio.Empresarial.Negocios.Financeiro
 Imports Mivorio.Empresarial.Negocios.ReformaTributaria
-Imports Mivorio.Empresarial.Repositorio.Empresa
+Imports Mivorio.Empresarial.Repositorio.ConfiguracoesEmpresa
 Imports Mivorio.Empresarial.Repositorio.Faturamentos
 Imports Mivorio.Empresarial.Repositorio.Materiais
 Imports Mivorio.Empresarial.UI

@@ -23,7 +23,7 @@ Imports Mivorio.Empresarial.Repositorio
 Imports Mivorio.Empresarial.Repositorio.Agco
 Imports Mivorio.Empresarial.Repositorio.BancoDados
 Imports Mivorio.Empresarial.Repositorio.Cadastros
-Imports Mivorio.Empresarial.Repositorio.Empresa
+Imports Mivorio.Empresarial.Repositorio.ConfiguracoesEmpresa
 Imports Mivorio.Empresarial.Repositorio.Faturamentos
 Imports Mivorio.Empresarial.Repositorio.Financeiro
 Imports Mivorio.Empresarial.Repositorio.PDV
@@ -39,6 +39,9 @@ Imports System.Windows.Media.Animation
 
 Partial Class frm_Principal
     Inherits System.Windows.Forms.Form
+
+    ' Entities repository created at load, read by the PAF-ECF state check.
+    Private _entidadeRepositorio As Mivorio.Empresarial.Repositorio.Cadastros.EntidadeRepositorio
 
 
     ''' <summary>

@@ -1,6 +1,6 @@
 Imports ADODB
 Imports Mivorio.Empresarial.DBO
-Imports Mivorio.Empresarial.Repositorio.Empresa
+Imports Mivorio.Empresarial.Repositorio.ConfiguracoesEmpresa
 Imports Mivorio.Empresarial.Utilitarios.Enums.Faturamento
 
 Partial Public Class frm_Receituarios

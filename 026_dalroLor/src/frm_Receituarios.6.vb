@@ -4,7 +4,7 @@ Imports ADODB
 Imports Mivorio.Empresarial.DBO
 Imports Mivorio.Empresarial.Entities
 Imports Mivorio.Empresarial.Repositorio
-Imports Mivorio.Empresarial.Repositorio.Empresa
+Imports Mivorio.Empresarial.Repositorio.ConfiguracoesEmpresa
 
 Partial Public Class frm_Receituarios
     Inherits System.Windows.Forms.Form

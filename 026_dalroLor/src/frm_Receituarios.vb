@@ -1,7 +1,7 @@
 Imports Mivorio.Empresarial
 Imports Mivorio.Empresarial.UI
 Imports Mivorio.Empresarial.Repositorio
-Imports Mivorio.Empresarial.Repositorio.Empresa
+Imports Mivorio.Empresarial.Repositorio.ConfiguracoesEmpresa
 Imports Mivorio.Empresarial.Repositorio.Cadastros
 Imports Mivorio.Empresarial.Repositorio.Faturamentos
 

@@ -14,6 +14,7 @@ Partial Public Class boleto
 
         Try
 
+            Conexao_Boleto = _Conexao
             Call _Conexao.Conectar(True)
 
             st_Status.Text = "Aguarde... Gerando o Html..."
