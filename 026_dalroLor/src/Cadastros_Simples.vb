@@ -91,3 +91,23 @@ Public Class frm_FuncionariosExpediente
         Campo("Expediente", "DS_FUNCIONARIOS_EXPEDIENTE", txt_Expediente)
     End Sub
 End Class
+
+''' <summary>
+''' CFOP codes (TBL_CFOP): the nature of the operation, its short form and the codes used inside
+''' and outside the state (as "5.102"/"6.102", the form the screens read them in). frm_PesqCFOP is
+''' its search; the change log reads lbl_Cod.
+''' </summary>
+Public Class frm_CFOP
+    Inherits Cadastro_Tabela
+    Friend WithEvents txt_Natureza_Operacao As New TextBox With {.Name = "txt_Natureza_Operacao", .Width = 450, .CharacterCasing = CharacterCasing.Upper}
+    Friend WithEvents txt_Natureza_Resumida As New TextBox With {.Name = "txt_Natureza_Resumida", .Width = 250, .CharacterCasing = CharacterCasing.Upper}
+    Friend WithEvents txt_CFOP_Dentro As New TextBox With {.Name = "txt_CFOP_Dentro", .Width = 80}
+    Friend WithEvents txt_CFOP_Fora As New TextBox With {.Name = "txt_CFOP_Fora", .Width = 80}
+    Public Sub New()
+        MyBase.New("CFOP", "TBL_CFOP", "CD_CFOP", "DS_NATUREZA_OPERACAO")
+        Campo("Natureza da Operação", "DS_NATUREZA_OPERACAO", txt_Natureza_Operacao)
+        Campo("Natureza Resumida", "DS_NATUREZA_RESUMIDA", txt_Natureza_Resumida)
+        Campo("CFOP Dentro do Estado", "DS_CFOP_DENTRO", txt_CFOP_Dentro)
+        Campo("CFOP Fora do Estado", "DS_CFOP_FORA", txt_CFOP_Fora)
+    End Sub
+End Class

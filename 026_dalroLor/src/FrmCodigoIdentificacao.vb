@@ -63,7 +63,7 @@ Public Class FrmCodigoIdentificacao
     End Sub
 
     Private Sub CarregarDadosCabecalho()
-        txtServico.Text = _servico.CodigoMaterial
+        txtServico.Text = _servico.Codigo
         lblServico.Text = _servico.Descricao
     End Sub
 
@@ -293,7 +293,7 @@ Public Class FrmCodigoIdentificacao
             End Select
             ' txtServico carries the CD_SERVICO tag and every query filters on it. It is written
             ' back after each mode change whatever the helpers did to tagged fields.
-            txtServico.Text = _servico.CodigoMaterial
+            txtServico.Text = _servico.Codigo
 
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)

@@ -247,12 +247,12 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                             obj.Aceite = " "
                                             obj.CedenteBoleto.Convenio = CStr(0)
                                             obj.CodigoLancamento = CStr(0)
-                                            obj.DataProcessamento = CDate("0")
+                                            obj.DataProcessamento = Date.MinValue
 
                                             If .Fields("X_GERAR_OCORRENCIA_ALTERACAO_VENCIMENTO").Value = "1" Then
                                                 obj.DataVencimento = CDate(Rst_Query.Fields("DT_VENCIMENTO").Value)
                                             Else
-                                                obj.DataVencimento = CDate("0")
+                                                obj.DataVencimento = Date.MinValue
                                             End If
 
                                             obj.Especie = New EspecieDocumento(0)

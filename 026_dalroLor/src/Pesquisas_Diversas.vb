@@ -346,3 +346,55 @@ Public Class frm_PesqFinanceiro_Titulos_AReceber_Parcelas_Historico
     Protected Overrides Sub Devolver(ByVal Linha_Escolhida As DataGridViewRow)
     End Sub
 End Class
+
+''' <summary>
+''' The serial numbers recorded for the purchase-invoice item open in frm_NotaFiscal_Entrada_Itens
+''' (SEL_COMPRAS_NOTAFISCAL_ENTRADA_ITENS_NUMEROS_SERIE by its ed_Entrada and ed_Item):
+''' frm_NotaFiscal_Entrada_Itens_Numero_Serie's own search, which loads the chosen CD_ID from
+''' Codigo_Pesquisado.
+''' </summary>
+Public Class frm_PesqNotaFiscal_Entrada_Itens_Numero_Serie
+    Inherits Pesquisa_Lista
+
+    Public Sub New()
+        MyBase.New("Pesquisa de Números de Série da Nota Fiscal de Entrada", "CD_ID", "DS_NR_SERIE")
+    End Sub
+
+    Protected Overrides Function Consulta(ByRef Valores As List(Of Object)) As String
+        If Not IsNumeric(frm_NotaFiscal_Entrada_Itens.ed_Entrada.Text) OrElse Not IsNumeric(frm_NotaFiscal_Entrada_Itens.ed_Item.Text) Then Return Nothing
+        Valores.Add(CLng(frm_NotaFiscal_Entrada_Itens.ed_Entrada.Text))
+        Valores.Add(CLng(frm_NotaFiscal_Entrada_Itens.ed_Item.Text))
+        Return "SELECT CD_ID, CD_ITEM, CD_MATERIAL, DS_MATERIAL, DS_NR_SERIE, NR_CNPJ_IMPORTADOR, DS_OBS FROM DBO.SEL_COMPRAS_NOTAFISCAL_ENTRADA_ITENS_NUMEROS_SERIE" &
+               " WHERE CD_ENTRADA = ? AND CD_ITEM = ? ORDER BY DS_NR_SERIE"
+    End Function
+
+    Protected Overrides Sub Devolver(ByVal Linha_Escolhida As DataGridViewRow)
+    End Sub
+End Class
+
+''' <summary>
+''' The import-declaration additions of the invoice open in frm_Outras_Notas_Replicacao_Declaracao_Adicao
+''' (SEL_NOTAS_EMITIDAS_DECLARACAO_IMPORTACAO_ADICOES by its ed_Nota): the chosen CD_ID goes to its
+''' txt_Adicao and the addition number to lbl_Adicao, as its txt_Adicao validation reads them.
+''' </summary>
+Public Class frm_PesqOutras_Notas_Replicacao_Declaracao_Adicao
+    Inherits Pesquisa_Lista
+
+    Public Sub New()
+        MyBase.New("Pesquisa de Adições da Declaração de Importação", "CD_ID", "NR_ADICAO")
+    End Sub
+
+    Protected Overrides ReadOnly Property Campo_Destino As String
+        Get
+            Return "Adicao"
+        End Get
+    End Property
+
+    Protected Overrides Function Consulta(ByRef Valores As List(Of Object)) As String
+        Dim Nota = Valor_Chamou("ed_Nota")
+        If Nota = "" Then Return Nothing
+        Valores.Add(CLng(Nota))
+        Return "SELECT DISTINCT CD_ID, NR_ADICAO, NR_ADICAO_SEQUENCIAL, CD_FABRICANTE FROM DBO.SEL_NOTAS_EMITIDAS_DECLARACAO_IMPORTACAO_ADICOES" &
+               " WHERE CD_NOTA = ? ORDER BY NR_ADICAO, NR_ADICAO_SEQUENCIAL"
+    End Function
+End Class

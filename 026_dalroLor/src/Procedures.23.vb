@@ -151,7 +151,7 @@ Partial Public Module Procedures
     ''' <summary>
     ''' Every failure is swallowed, so logging can never raise an error inside the error handler.
     ''' </summary>
-    Public Sub Gravar_Historico_Erros(Erro As String, Ds_Formulario As String)
+    Public Sub Gravar_Historico_Erros(Erro As String, Ds_Formulario As String, Optional Cn As ADODB.Connection = Nothing)
         Try
 
             Dim Ds_Usuario As String = CStr(Codigo_Usuario)
@@ -161,7 +161,7 @@ Partial Public Module Procedures
             Dim Ds_Terminal As String = My.Computer.Name
 
             Dim Cmd As New ADODB.Command
-            Cmd.ActiveConnection = ConexaoBd.CnBanco
+            Cmd.ActiveConnection = If(Cn, ConexaoBd.CnBanco)
             Cmd.CommandText = "INSERT INTO DBO.TBL_HISTORICO_ERROS (" & _
                                  "    CD_USUARIO, " & _
                                  "             DS_FORM, " & _

@@ -80,6 +80,7 @@ Public Module Variaveis
     Public PermissoesUsuario As Mivorio.Empresarial.Dominio.ObjetosDeValor.PermissaoUsuario
     '** Identifica os arquivos temporários (DANFE, boletos em PDF) desta sessão do programa.
     Public Sessao_ID As String = Guid.NewGuid().ToString("N")
+    Public SenhaUsuario As String
     Public StringConnAdoNetBancoLOG As String
     Public validarFiliaisPermitidas As Boolean
 
@@ -230,5 +231,9 @@ Public Module Variaveis
     Public Gera_Grupo_Difal_NFe As Boolean
     Public Perfil_Requisitos_PAFECF_Por_Estado As String = ""
     Public Lista_Fechamento_Periodo_Contabil As New List(Of Fechamento_Periodo_Contabil)
+
+    '** Central de certificados (uso por empresa/filial, certificado para assinar) e configurações de orçamento
+    Public CentralCertificadosServico As New Mivorio.Empresarial.Negocios.Certificado.CentralCertificadosServico()
+    Public ConfiguracoesDoOrcamento As New OrcamentoConfiguracao()
 
 End Module

@@ -92,14 +92,14 @@ Partial Public Class frmAcertoFinanceiro
         GerarOcorrencia = IsGerarOcorrenciaBaixaTitulosRemessaGerada(TitulosReceberBaixas)
 
         ' Any operation other than Receber writes to the payables payments table.
-        NomeTabela = IIf((operacaoAtual = TipoOperacao.Receber), "TBL_FINANCEIRO_TITULOS_ARECEBER_BAIXAS", "TBL_FINANCEIRO_TITULOS_APAGAR_BAIXAS")
+        NomeTabela = IIf((operacaoAtual = TipoOperacao.Recebimento), "TBL_FINANCEIRO_TITULOS_ARECEBER_BAIXAS", "TBL_FINANCEIRO_TITULOS_APAGAR_BAIXAS")
 
         'VERIFICA SE A EMPRESA ADOTA REGIME DE APURAÇÃO DE CUSTOS
         Modenizar = Funcoes.retornarValorConsulta(Of Integer)(String.Format("SELECT NR_REGIME_APURACAO_CUSTOS FROM DBO.TBL_EMPRESAS_FILIAIS WHERE CD_FILIAL = {0} AND CD_EMPRESA = {1}", Funcoes.ToInteger(txtFilial.Text, 0), Variaveis.Codigo_Empresa), 0, False)
 
         'BUSCA MOEDA PADRÃO PARA BAIXAS
         MoedaPadrao = Funcoes.retornarValorConsulta(Of Integer)(String.Format("SELECT CD_MOEDA_PADRAO{0} FROM DBO.TBL_FINANCEIRO_CONFIGURACOES WHERE CD_FILIAL = {1} AND CD_EMPRESA = {2}",
-                                                                               IIf((operacaoAtual = TipoOperacao.Receber), "", "_CP"),
+                                                                               IIf((operacaoAtual = TipoOperacao.Recebimento), "", "_CP"),
                                                                                Funcoes.ToInteger(txtFilial.Text, 0), Variaveis.Codigo_Empresa), 0, False)
 
         ' Modenizar is read once for all titles. A non-numeric branch becomes 0, and a missing
@@ -153,13 +153,13 @@ Partial Public Class frmAcertoFinanceiro
 
                 ' The other-deductions and other-additions columns carry a CR or CP suffix that
                 ' depends on the table in use. The field name is built to match.
-                rst.Fields.Item(String.Format("VL_OUTRAS_DEDUCOES_{0}", IIf((operacaoAtual = TipoOperacao.Receber), "CR", "CP"))).Value = BaixaTitulo.ValorOutrasDeducoes
-                rst.Fields.Item(String.Format("VL_OUTROS_ACRESCIMOS_{0}", IIf((operacaoAtual = TipoOperacao.Receber), "CR", "CP"))).Value = BaixaTitulo.ValorOutrosAcrescimos
+                rst.Fields.Item(String.Format("VL_OUTRAS_DEDUCOES_{0}", IIf((operacaoAtual = TipoOperacao.Recebimento), "CR", "CP"))).Value = BaixaTitulo.ValorOutrasDeducoes
+                rst.Fields.Item(String.Format("VL_OUTROS_ACRESCIMOS_{0}", IIf((operacaoAtual = TipoOperacao.Recebimento), "CR", "CP"))).Value = BaixaTitulo.ValorOutrosAcrescimos
                 rst.Fields.Item("VL_PAGAMENTO").Value = BaixaTitulo.ValorPagamento
                 rst.Fields.Item("VL_VARIACAO").Value = BaixaTitulo.ValorVariacaoMoeda
 
                 'GERAR OCORRÊNCIA
-                If (operacaoAtual = TipoOperacao.Receber) Then
+                If (operacaoAtual = TipoOperacao.Recebimento) Then
                     ' Only receivable payments get the occurrence flag.
                     rst.Fields.Item("X_GERAR_OCORRENCIA_BAIXA").Value = GerarOcorrenciaTitulo
 
@@ -188,7 +188,7 @@ Partial Public Class frmAcertoFinanceiro
 
             ' Credit limit and card administrator fee run only when receiving. Accounting, advance
             ' and cost split run for both operations, all with the same item number.
-            If (operacaoAtual = TipoOperacao.Receber) Then
+            If (operacaoAtual = TipoOperacao.Recebimento) Then
                 GerarLimiteCredito(BaixaTitulo.CodigoLancamento, Funcoes.ToInteger(txtEntidade.Text, 0), 3, CodigoItemBaixa, BaixaTitulo.NumeroParcela)
                 GerarTarifaAdministradoraCartao(BaixaTitulo, CodigoItemBaixa)
             End If
@@ -321,7 +321,7 @@ Partial Public Class frmAcertoFinanceiro
 
         ' The credit limit is updated once, after all cheques are written, and only when
         ' receiving.
-        If operacaoAtual = TipoOperacao.Receber Then AtualizarLimiteCreditoClienteCheques(cheques)
+        If operacaoAtual = TipoOperacao.Recebimento Then AtualizarLimiteCreditoClienteCheques(cheques)
 
     End Sub
 
@@ -348,7 +348,7 @@ Partial Public Class frmAcertoFinanceiro
                 ' The lancamento column and the flag column are chosen by operation, and the flag
                 ' is always 1. The item and instalment are fixed at 1, and the outgoing account is
                 ' null.
-                sqlInsert.Append(String.Format("INSERT INTO DBO.TBL_ENTIDADES_ADIANTAMENTOS(CD_CONTA_CORRENTE_ENTRADA,CD_CONTA_CORRENTE_SAIDA,CD_EMPRESA      ,CD_ENTIDADE          ,CD_FILIAL                      ,CD_ITEM,CD_LCTO_{0}, DS_REFERENTE            ,NR_PARCELA,VL_SAIDA                                    ,DT_LANCAMENTO                                        ,{1}) ", If(operacaoAtual = TipoOperacao.Receber, "CR", "CP"), If(operacaoAtual = TipoOperacao.Receber, "X_ADTO_CLIENTE", "X_ADTO_FORNECEDOR")))
+                sqlInsert.Append(String.Format("INSERT INTO DBO.TBL_ENTIDADES_ADIANTAMENTOS(CD_CONTA_CORRENTE_ENTRADA,CD_CONTA_CORRENTE_SAIDA,CD_EMPRESA      ,CD_ENTIDADE          ,CD_FILIAL                      ,CD_ITEM,CD_LCTO_{0}, DS_REFERENTE            ,NR_PARCELA,VL_SAIDA                                    ,DT_LANCAMENTO                                        ,{1}) ", If(operacaoAtual = TipoOperacao.Recebimento, "CR", "CP"), If(operacaoAtual = TipoOperacao.Recebimento, "X_ADTO_CLIENTE", "X_ADTO_FORNECEDOR")))
                 ' Single quotes in Referente are doubled so they stay inside the SQL literal. For
                 ' example, it's becomes it''s.
                 sqlInsert.Append(String.Format("                                     VALUES({0}          ,null                   ,{1},{2},{3},1      ,{4}                                      ,'{5}',1         ,{6},{7},1 ) ", IdContaCorrenteAdiantamentoOrigem, Variaveis.Codigo_Empresa, Funcoes.ToInteger(txtEntidade.Text, 0), Funcoes.ToInteger(txtFilial.Text, 0), lancamento.CodigoLancamento, Replace(lancamento.Referente, "'", "''"), Funcoes.FormatDecimalValue(lancamento.ValorSaida), Funcoes.FormatStandardDateTime(txtDataRecebimento.Text)))

@@ -138,13 +138,13 @@ Public Class frmAcertoFinanceiroContaCaixa
     Private Sub btnOperacao_Click(sender As Object, e As EventArgs) Handles btnOperacao.Click
 
         ' The search is limited to CaixaContaCorrente operations.
-        frmAcertoFinanceiroOperacoes.ChamarFormularioPesquisa(True, Mivorio.Empresarial.Entities.TipoMovimentacao.CaixaContaCorrente, "")
+        frmAcertoFinanceiroOperacoes.ChamarFormularioPesquisa(True, TipoMovimentacao.CaixaContaCorrente, "")
 
         If Variaveis.SelecionouRegistroPesquisa Then
 
             txtOperacao.Text = Codigo_Pesquisado
 
-            AcertoFinanceiro.Biblioteca.VerificarOperacaoInformada(txtOperacao, lblOperacao, Mivorio.Empresarial.Entities.TipoMovimentacao.CaixaContaCorrente, True)
+            AcertoFinanceiro.Biblioteca.VerificarOperacaoInformada(txtOperacao, lblOperacao, TipoMovimentacao.CaixaContaCorrente, True)
 
             CarregarDadosOperacao()
 
@@ -156,7 +156,7 @@ Public Class frmAcertoFinanceiroContaCaixa
 
         ' Every time focus leaves the operation box, the operation-derived fields are reloaded and
         ' any values in them are overwritten.
-        AcertoFinanceiro.Biblioteca.VerificarOperacaoInformada(txtOperacao, lblOperacao, Mivorio.Empresarial.Entities.TipoMovimentacao.CaixaContaCorrente, True)
+        AcertoFinanceiro.Biblioteca.VerificarOperacaoInformada(txtOperacao, lblOperacao, TipoMovimentacao.CaixaContaCorrente, True)
 
         CarregarDadosOperacao()
 

@@ -332,13 +332,13 @@ Public Class frmEmpresaConfiguracaoExportacaoConexaoBanco
             ' The reload above refills txtSenha from DS_SENHA, so decryption has to run after it,
             ' not before.
             If Not String.IsNullOrWhiteSpace(txtSenha.Text) Then
-                txtSenha.Text = _criptografiaServico.DescriptografarTexto(txtSenha.Text)
+                txtSenha.Text = _criptografiaServico.Decifra(txtSenha.Text)
             End If
 
             Return True
         Else
             If Not String.IsNullOrWhiteSpace(txtSenha.Text) Then
-                txtSenha.Text = _criptografiaServico.DescriptografarTexto(txtSenha.Text)
+                txtSenha.Text = _criptografiaServico.Decifra(txtSenha.Text)
             End If
 
             Return False
@@ -372,7 +372,7 @@ Public Class frmEmpresaConfiguracaoExportacaoConexaoBanco
         End If
 
         If Not String.IsNullOrWhiteSpace(txtSenha.Text) Then
-            txtSenha.Text = _criptografiaServico.DescriptografarTexto(txtSenha.Text)
+            txtSenha.Text = _criptografiaServico.Decifra(txtSenha.Text)
         End If
     End Sub
 
@@ -443,7 +443,7 @@ Public Class frmEmpresaConfiguracaoExportacaoConexaoBanco
     Private Function ValidarConexaoBanco() As Boolean
 
         Dim gerenciadorFirebird As New GerenciadorFirebirdPostgreSql()
-        gerenciadorFirebird.DefinirConexao(txtCodigo.Text, txtUsuario.Text, _criptografiaServico.DescriptografarTexto(txtSenha.Text), txtNomeBanco.Text, txtServidor.Text, txtPorta.Text, txtNome.Text)
+        gerenciadorFirebird.DefinirConexao(txtCodigo.Text, txtUsuario.Text, _criptografiaServico.Decifra(txtSenha.Text), txtNomeBanco.Text, txtServidor.Text, txtPorta.Text, txtNome.Text)
 
         Dim repoBase As New RepositorioBase(gerenciadorFirebird.RetornarStringConexao, gerenciadorFirebird.ObterTipoBanco)
 

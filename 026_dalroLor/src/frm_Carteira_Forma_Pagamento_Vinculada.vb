@@ -236,7 +236,7 @@ Public Class frm_Carteira_Forma_Pagamento_Vinculada
                 st_Status.Text = "Aguarde... Excluíndo Dados."
                 Application.DoEvents()
                 If IsNumeric(lbl_ID.Text) Then
-                    If MsgBox("Confirma Exclusão da Forma de Pagamento Vinculada : " & txt_FrPagto.Text & "?", vbQuestion + vbYesNo + vbDefaultButton2, frm_Principal.Info.Title) = MsgBoxResult.No Then Exit Sub
+                    If MsgBox("Confirma Exclusão da Forma de Pagamento Vinculada : " & txt_FrPagto.Text & "?", vbQuestion + vbYesNo + vbDefaultButton2, My.Application.Info.Title) = MsgBoxResult.No Then Exit Sub
                     Loading_Inicia()
                     ' A saved link is removed by carteira and item, not by CD_ID. Atualiza_Item
                     ' then closes the gap left in the item numbers.
@@ -245,7 +245,7 @@ Public Class frm_Carteira_Forma_Pagamento_Vinculada
                     Atualiza_Item()
                 Else
                     'Cancelando Cadastro antes de ter Salvo
-                    If MsgBox("Cancelar Cadastro?", vbQuestion + vbYesNo + vbDefaultButton2, frm_Principal.Info.Title) = MsgBoxResult.No Then Exit Sub
+                    If MsgBox("Cancelar Cadastro?", vbQuestion + vbYesNo + vbDefaultButton2, My.Application.Info.Title) = MsgBoxResult.No Then Exit Sub
                 End If
 
 
@@ -287,7 +287,7 @@ Public Class frm_Carteira_Forma_Pagamento_Vinculada
             ' Verifica_ErrorProvider.
             If Not IsNumeric(txt_FrPagto.Text) Then Provider_Erro(frm_Principal.ErrorProvider, txt_FrPagto, "Código da Forma de Pagamento é Obrigatório.", ErrorIconAlignment.MiddleLeft)
             If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) Then
-                MsgBox("Existem Campos que ainda não Foram Válidados. Favor Corrigir!", vbOKOnly + vbExclamation, frm_Principal.Info.Title)
+                MsgBox("Existem Campos que ainda não Foram Válidados. Favor Corrigir!", vbOKOnly + vbExclamation, My.Application.Info.Title)
                 Seta_Foco_Erro(frm_Principal.ErrorProvider, Me)
                 Exit Sub
             End If
@@ -436,7 +436,7 @@ Public Class frm_Carteira_Forma_Pagamento_Vinculada
             If Comando = 0 Then
                 If btn_Novo.Enabled = False Then Exit Sub
                 If btn_Editar.Enabled = False Then
-                    If MsgBox("Salvar Registro?", vbYesNo + vbQuestion, frm_Principal.Info.Title) = MsgBoxResult.Yes Then
+                    If MsgBox("Salvar Registro?", vbYesNo + vbQuestion, My.Application.Info.Title) = MsgBoxResult.Yes Then
                         Gravar(0)
                     End If
                 End If
@@ -856,7 +856,7 @@ Public Class frm_Carteira_Forma_Pagamento_Vinculada
             'Verifica se o Usuario Tem acessso de Alteração
             If TbPermissoes.Fields("X_Alterar").Value = True Then
                 If btn_Editar.Enabled = False Then
-                    Select Case MsgBox(Text & " não salvo." & Chr(13) & "Salvar Registro?", vbQuestion + vbYesNoCancel + vbDefaultButton3, frm_Principal.Info.Title)
+                    Select Case MsgBox(Text & " não salvo." & Chr(13) & "Salvar Registro?", vbQuestion + vbYesNoCancel + vbDefaultButton3, My.Application.Info.Title)
                         Case MsgBoxResult.Cancel
                             e.Cancel = True
                             Exit Sub
@@ -1128,7 +1128,7 @@ Public Class frm_Carteira_Forma_Pagamento_Vinculada
 
         Try
             If dgv_Detalhamento.RowCount <= 0 Then Exit Sub
-            If MsgBox("Confirma Exclusão de Todas as Formas de Pagamento Autorizadas?", vbQuestion + vbYesNo + vbDefaultButton2, frm_Principal.Info.Title) = MsgBoxResult.No Then Exit Sub
+            If MsgBox("Confirma Exclusão de Todas as Formas de Pagamento Autorizadas?", vbQuestion + vbYesNo + vbDefaultButton2, My.Application.Info.Title) = MsgBoxResult.No Then Exit Sub
 
             ' Rows are deleted by CD_ID while the grid is still bound to the old data, so row
             ' indexes stay valid for the whole loop. No renumbering is needed because every link
@@ -1140,7 +1140,7 @@ Public Class frm_Carteira_Forma_Pagamento_Vinculada
 
             Next
 
-            MsgBox("EXCLUSÃO DOS DADOS EFETUADA COM SUCESSO!", vbInformation, frm_Principal.Info.Title)
+            MsgBox("EXCLUSÃO DOS DADOS EFETUADA COM SUCESSO!", vbInformation, My.Application.Info.Title)
 
             Carrega_Totais_Itens()
             Novo(2)

@@ -151,7 +151,7 @@ Partial Public Class frm_Compras_Ordem_Compra
                     If Me.ed_Status.Text <> 2 And X <> "" Then
                         frm_Principal.st_Status.Text = "Aguarde... Atualizando Status."
                         Application.DoEvents()
-                        BD.ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_COMPRAS_ORDEM_COMPRA SET CD_STATUS = 2 WHERE CD_ORDEM_COMPRA = " & Me.lbl_Cod.Text)
+                        ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_COMPRAS_ORDEM_COMPRA SET CD_STATUS = 2 WHERE CD_ORDEM_COMPRA = " & Me.lbl_Cod.Text)
                     End If
                 End If
             End If

@@ -9,7 +9,7 @@ Partial Public Class frm_Compras_Solicitacao_Transferencias
         lbl_Produto.Text = item.Descricao
         ' The material's unit must exist. FirstOrDefault gives Nothing when no unit matches, and
         ' reading Abreviatura then raises.
-        lbl_Unidade.Text = _contexto.BuscarTodosRegistros(Of Mivorio.Empresarial.BD.Tabelas.MaterialUnidade)(Function(x) x.Codigo = item.CodigoUnidade).FirstOrDefault.Abreviatura
+        lbl_Unidade.Text = _contexto.BuscarTodosRegistros(Of Mivorio.Empresarial.BD.Tabelas.Estoque.Cadastros.MaterialUnidade)(Function(x) x.Codigo = item.CodigoUnidade).FirstOrDefault.Abreviatura
         ' The requested quantity is the lot's whole stock figure.
         txt_NrQuantidade.Text = lote.NumeroEstoque
         txt_Lote.Text = lote.CodigoLote

@@ -1527,7 +1527,7 @@ Public Class frm_Contabil_Lancamentos_CTB
                 ' "99 - IMPLANTACAO SALDO INICIAL" gives 99. Any label text that does not start
                 ' with a number followed by a space makes Convert.ToInt16 throw.
                 Dim origem As Int16 = Convert.ToInt16(lbl_Origem.Text.Split(" "c)(0))
-                Dim historico As Mivorio.Empresarial.Entities.Contabilidade.HistoricoContabil = _repositorioContabilidade.ObterHistoricoContabilPorCodigo(txt_Historico.Text)
+                Dim historico As Mivorio.Empresarial.BD.Tabelas.Contabilidade.HistoricoContabil = _repositorioContabilidade.ObterHistoricoContabilPorCodigo(txt_Historico.Text)
                 Select Case origem
                     Case 2, 3
                         ' For origins 2 and 3 the observation is read from the text box of the

@@ -458,7 +458,7 @@ Public Class frm_ControleEntregaMontagemCarga
             ' Users with a code who are not administrators see only the current branch.
             ' Administrators get no branch clause, and code 0 skips the lookup entirely.
             If Codigo_Usuario <> 0 Then
-                Dim usuarioRepositorio As IRepositorioUsuario = New UsuarioRepositorio(RepositorioBaseEmpresarial.ObterInstancia)
+                Dim usuarioRepositorio As IUsuarioRepositorio = New UsuarioRepositorio(RepositorioBaseEmpresarial.ObterInstancia)
                 Dim usuario = usuarioRepositorio.ObterUsuario(Integer.Parse(CStr(Codigo_Usuario)))
                 Str_Filtro &= $" {If(usuario.Administrador, "", $"AND SEL_ENTREGAS.CD_FILIAL = {Codigo_Filial}")}"
             End If

@@ -105,8 +105,8 @@ Partial Public Class frm_DCe
                     ' The DACE is printed only after a successful authorization.
                     Call Relatorio()
                 Else
-                    Call AtualizarStatusLancamento(EStatusLancamento.Finalizada)
-                    Call _contexto.ExecutarComando($"UPDATE TBL_DCE SET CD_STATUS = {CInt(EStatusLancamento.Finalizada)} WHERE CD_LANCAMENTO = {dceFaturamento.Codigo}")
+                    Call AtualizarStatusLancamento(EStatusLancamento.Finalizado)
+                    Call _contexto.ExecutarComando($"UPDATE TBL_DCE SET CD_STATUS = {CInt(EStatusLancamento.Finalizado)} WHERE CD_LANCAMENTO = {dceFaturamento.Codigo}")
                     MsgBox("Falha na Autorização da DCe:" & vbNewLine & $"{iteracao.CStat} - {iteracao.XMotivo}", vbExclamation, My.Application.Info.Title)
                 End If
 
@@ -176,8 +176,8 @@ Partial Public Class frm_DCe
 
             ' lblCod.Text is placed directly into the SQL, so it must hold the numeric code of the
             ' loaded entry at this point.
-            Call _contexto.ExecutarComando($"UPDATE TBL_DCE SET CD_STATUS = {CInt(EStatusLancamento.Cancelada)} WHERE CD_LANCAMENTO = {lblCod.Text}")
-            Call AtualizarStatusLancamento(EStatusLancamento.Cancelada)
+            Call _contexto.ExecutarComando($"UPDATE TBL_DCE SET CD_STATUS = {CInt(EStatusLancamento.Cancelado)} WHERE CD_LANCAMENTO = {lblCod.Text}")
+            Call AtualizarStatusLancamento(EStatusLancamento.Cancelado)
 
             Call Loading_Fim(False)
             Call Localizar()

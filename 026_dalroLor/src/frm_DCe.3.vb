@@ -60,7 +60,7 @@ Partial Public Class frm_DCe
 
             ' Cancelling is allowed only while the status equals EStatusNfe.Cadastrada. A
             ' non-numeric status makes CDbl throw and is reported through Trata_Erros.
-            If CDbl(edStatus.Text) <> EStatusNfe.Cadastrada Then
+            If CDbl(edStatus.Text) <> EStatusNfe.NaoEnviada Then
                 'CADASTRADA
                 Exit Sub
             End If

@@ -194,7 +194,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
         If IsNumeric(txtSituacao.Text) Then
 
             'RETORNA 1 QUANDO GERA TRANSFERENCIA
-            Return Me.IsSituacaoGeraTransferencia() AndAlso ObterTipoSituacaoTitulo() <> TipoSituacaoTitulo.Protesto
+            Return Me.IsSituacaoGeraTransferencia() AndAlso ObterTipoSituacaoTitulo() <> TipoSituacaoTitulo.PROTESTADO
 
         Else
             Return False
@@ -348,7 +348,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
                             MsgBox("Foram selecionados títulos já descontados, Operação não Executada!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                             Return False
                         End If
-                    Case TipoSituacaoTitulo.Protesto
+                    Case TipoSituacaoTitulo.PROTESTADO
                         If (From Linha In dgvRows Where Linha.Cells("DS_SITUACAO").Value.ToString() <> "D" Select Linha).Count() > 0 Then
                             MsgBox("Foram selecionados títulos que não foram descontados, Operação não Executada!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                             Return False

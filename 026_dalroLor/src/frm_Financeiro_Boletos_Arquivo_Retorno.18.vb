@@ -112,7 +112,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
         conn_qserv.st_Status_Principal = frm_Principal.st_Status
         conn_qserv.Tag_Exportacao = ""
         conn_qserv.frm_Pai_Principal = frm_Principal
-        conn_qserv.CnBanco_Principal = Mivorio.Empresarial.ConexaoBd.CnBanco
+        conn_qserv.CnBanco_Principal = ConexaoBd.CnBanco
         conn_qserv.Codigo_Empresa_Principal = dalroLor.Variaveis.Codigo_Empresa
         conn_qserv.Codigo_Filial_Principal = dalroLor.Variaveis.Codigo_Filial
         conn_qserv.Codigo_Usuario_Principal = dalroLor.Variaveis.Codigo_Usuario
@@ -120,8 +120,8 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
         conn_qserv.img_Menus_Principal = frm_Principal.img_Menus
         conn_qserv.sta_Menu_Principal = frm_Principal.sta_Menu
         conn_qserv.Loading_Principal = frm_Principal.Loading
-        conn_qserv.User_DB_Principal = Mivorio.Empresarial.ConexaoBd.User_DB
-        conn_qserv.Senha_DB_Principal = Mivorio.Empresarial.ConexaoBd.Senha_DB
+        conn_qserv.User_DB_Principal = ConexaoBd.User_DB
+        conn_qserv.Senha_DB_Principal = ConexaoBd.Senha_DB
         conn_qserv.Ds_Database_Name_Principal = dalroLor.Variaveis.Ds_DatabaseName_Relatorio
         conn_qserv.Ds_Server_Name_Principal = dalroLor.Variaveis.Ds_ServerName_Relatorio
         conn_qserv.frm_Chamou_Principal = dalroLor.Variaveis.frm_Chamou

@@ -254,7 +254,7 @@ Partial Public Class frm_Financeiro_Renegociacao
 
             ' The repository and context are created last, just before the branch checking account
             ' is obtained.
-            _repositorioFinanceiro = New Financeiro.FinanceiroRepositorio(repositorioBase)
+            _repositorioFinanceiro = New FinanceiroRepositorio(repositorioBase)
             _contexto = IoC.Kernel.Get(Of Mivorio.Empresarial.BD.BancoContexto)()
 
             ObterContaCorrenteFilial()

@@ -191,7 +191,7 @@ Partial Public Class frm_Financeiro_Titulos_AReceber
                                     "(CD_LANCAMENTO,         NR_PARCELA,     CD_USUARIO,             CD_USUARIOAT,       DT_VENCIMENTO, DT_PROROGACAO, CD_CARTEIRA, VL_PARCELA, VL_SALDO, NR_ATRASO, VL_PARCELA_MOEDA, DS_PARCELA_EXTENSO, DS_INTERVALOS_VENCIMENTOS)" &
                                 "SELECT                                                " & Codigo_Pesquisado & ", NR_PARCELA, " & Codigo_Usuario & ", " & Codigo_Usuario & ", DT_VENCIMENTO, DT_PROROGACAO, CD_CARTEIRA, VL_PARCELA, VL_SALDO, NR_ATRASO, VL_PARCELA_MOEDA, DS_PARCELA_EXTENSO, DS_INTERVALOS_VENCIMENTOS " &
                                 "FROM DBO.TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS " &
-                                "WHERE (CD_ID = " & .Fields("CD_ID").Value & ")")
+                                "WHERE (CD_ID = " & TbBusca.Fields("CD_ID").Value & ")")
                             End With
 
                             .MoveNext()

@@ -54,7 +54,7 @@ Partial Public Class frm_Importar_Lancamentos
             ' BancoContextoBase, hence the casts.
             _contexto = IoC.Kernel.[Get](Of BancoContexto)()
             _compraServico = New Compras.CompraServico(DirectCast(_contexto, BancoContextoBase), Codigo_Empresa, Codigo_Filial)
-            Dim ramoAtividadeReposotorio As New Negocios.Empresas.AdequacaoRamoAtividade.AdequacaoRamoAtividadeServico(DirectCast(_contexto, BancoContextoBase), Variaveis.Codigo_Empresa)
+            Dim ramoAtividadeReposotorio As New Mivorio.Empresarial.Negocios.Empresas.AdequacaoRamoAtividade.AdequacaoRamoAtividadeServico(DirectCast(_contexto, BancoContextoBase), Variaveis.Codigo_Empresa)
             Configuracao_Modulo = New List(Of Configuracao_Importar_Lancamentos)
 
             ' These start disabled. Only the cases below that need observations, the document type
@@ -817,8 +817,8 @@ Partial Public Class frm_Importar_Lancamentos
             _buscarOutrasNotasServico = New BuscarOutrasNotasServico(_contexto)
             _buscarFaturamentoServico = New BuscaFaturamentoServico(DirectCast(_contexto, BancoContextoBase))
             _reformaTributariaServico = New ReformaTributariaServico(RepositorioBaseEmpresarial.ObterInstancia(), _contexto)
-            _classificacaoTributariaServico = New Negocios.Contabilidade.ClassificacaoTributariaServico(_contexto)
-            _fcpServico = New Negocios.Fcp.FcpServico(_contexto, Variaveis.Codigo_Filial, Variaveis.Codigo_Empresa)
+            _classificacaoTributariaServico = New Mivorio.Empresarial.Negocios.Contabilidade.ClassificacaoTributariaServico(_contexto)
+            _fcpServico = New Mivorio.Empresarial.Negocios.Fcp.FcpServico(_contexto, Variaveis.Codigo_Filial, Variaveis.Codigo_Empresa)
         Catch ex As Exception
             ' The message carries the method name so the logged error shows where it came from.
             Call Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " + System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name)

@@ -43,7 +43,7 @@ Partial Public Class frm_Importar_Lancamentos
 
                     ' An empty launch code is stored as 0. DirectCast needs the balance cells to
                     ' already hold Decimal; any other type raises an error that the Catch handles.
-                    frm_Notas_Faturamento.listaSaldoPedido.Add(New frm_Notas_Faturamento.SaldoPedido(DirectCast(If(IsDBNull(dgv_Detalhamento.Rows(X).Cells("CD_LANCAMENTO").Value), 0, dgv_Detalhamento.Rows(X).Cells("CD_LANCAMENTO").Value), Integer),
+                    frm_Notas_Faturamento.listaSaldoPedido.Add(New frm_Notas_Faturamento_Simplificado.SaldoPedido(DirectCast(If(IsDBNull(dgv_Detalhamento.Rows(X).Cells("CD_LANCAMENTO").Value), 0, dgv_Detalhamento.Rows(X).Cells("CD_LANCAMENTO").Value), Integer),
                                                                                                       DirectCast(dgv_Detalhamento.Rows(X).Cells("NR_QUANTIDADE_SALDO").Value, Decimal),
                                                                                                       DirectCast(dgv_Detalhamento.Rows(X).Cells("NR_QUANTIDADE_FATURAR").Value, Decimal)))
                 Next

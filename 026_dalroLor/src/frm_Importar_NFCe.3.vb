@@ -38,7 +38,7 @@ Partial Public Class frm_Importar_NFCe
             End If
 
             Dim nota = From iten In NotaNFCe
-                       Where iten.Chave = chaveNota
+                       Where iten.nChave = chaveNota
 
 
             ' A non-numeric CME code makes CLng throw, which the Catch reports.
@@ -66,7 +66,7 @@ Partial Public Class frm_Importar_NFCe
 
             ' Gives the recipient CNPJ of this key, or Nothing when the key is not in NotaNFCe.
             Dim nota_itens = (From iten In NotaNFCe
-                              Where iten.Chave = chaveNota).
+                              Where iten.nChave = chaveNota).
                               Select(Function(iten)
                                          Return iten.Destinatario.CNPJ
                                      End Function).

@@ -93,7 +93,7 @@ Partial Public Class frm_Importar_NFCe
     Private _integracaoZen As IntegracaoZenServico
     Private _servicoImportacaoNfce As ImportarNFCeServico
     Private _servicoEntidade As BuscaEntidadeServico
-    Private _configurcaoCompras As ConfiguracaoCompra
+    Private _configurcaoCompras As Mivorio.Empresarial.Entities.Compras.ConfiguracoesCompras
     Private _timerPesquisaZenIntervalo As TimeSpan
     Private _stopWatchPesquisaZen As Stopwatch
     ''' <summary>

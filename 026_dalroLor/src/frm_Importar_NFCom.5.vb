@@ -104,7 +104,7 @@ Partial Public Class frm_Importar_NFCom
 
             AtualizarStatusProcessamento("Aguarde... Gerando Parcelas.")
 
-            Dim intervalo = Me._repositorioBase.BuscarTodosPorQueryGerador(Of Mivorio.Empresarial.Entities.Financeiro.IntervaloFormaPagamento)($"CD_FORMA_PAGAMENTO = {formaPagamento.Codigo}")
+            Dim intervalo = Me._repositorioBase.BuscarTodosPorQueryGerador(Of Mivorio.Empresarial.Entities.Faturamento.IntervaloFormaPagamento)($"CD_FORMA_PAGAMENTO = {formaPagamento.Codigo}")
             ' A payment form without interval rows yields no installments but still reports
             ' success.
             If intervalo Is Nothing OrElse intervalo.Count() = 0 Then
@@ -404,7 +404,7 @@ Partial Public Class frm_Importar_NFCom
     End Sub
 
     Private Function ObterValorRetencaoParaParcela(codigoLancamento As Integer, codigoFormaPagamento As Integer) As Decimal
-        Dim descontarRetencaoParcelas As Boolean = Me._repositorioBase.BuscarPorQueryGerador(Of Mivorio.Empresarial.Entities.FormaPagamento)(codigoFormaPagamento).DescontarRetencaoParcelas
+        Dim descontarRetencaoParcelas As Boolean = Me._repositorioBase.BuscarPorQueryGerador(Of Mivorio.Empresarial.BD.Tabelas.FormaPagamento)(codigoFormaPagamento).DescontarRetencaoParcelas
         Dim descontarRetido As Boolean? = Me._configuracoesCompras?.DescontarRetidoConformeConfiguracaoFormaPagamento
         ' Withheld taxes are deducted only when both the purchase configuration and the payment
         ' form allow it. A missing purchase configuration yields Nothing, which If treats as

@@ -51,7 +51,7 @@ Partial Public Class frm_Importar_NFCom
                 Exit Sub
             End If
 
-            Dim tipoDocto = _contexto.BuscarTodosRegistros(Of TipoDocumento)(Function(x) x.Codigo = CInt(txt_TipoDoc.Text)).FirstOrDefault()
+            Dim tipoDocto = _contexto.BuscarTodosRegistros(Of Mivorio.Empresarial.BD.Tabelas.TipoDocumento)(Function(x) x.Codigo = CInt(txt_TipoDoc.Text)).FirstOrDefault()
 
             If tipoDocto.CodigoOperacao = 1 Then
                 GerarContasAPagarOutras(codigoLancamento)

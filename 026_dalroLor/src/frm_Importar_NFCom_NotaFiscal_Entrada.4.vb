@@ -35,7 +35,7 @@ Partial Public Class frm_Importar_NFCom_NotaFiscal_Entrada
 
         If IsNumeric(itemModel.CodigoUnidadeConversao) Then
             fatorUnidadeConversao = _contexto _
-                .BuscarTodosRegistros(Of MaterialUnidade)(Function(x) x.Codigo = itemModel.CodigoUnidadeConversao) _
+                .BuscarTodosRegistros(Of Mivorio.Empresarial.BD.Tabelas.Estoque.Cadastros.MaterialUnidade)(Function(x) x.Codigo = itemModel.CodigoUnidadeConversao) _
                 .FirstOrDefault()?.FatorConversao
 
             ' The factor is copied only when it is greater than zero, so a missing or zero factor

@@ -635,7 +635,7 @@ Partial Public Class frm_Importar_NFSe
             ' exit must also call it and PararCronometro.
             Loading_Inicia(False)
 
-            Dim listaDeRegistros = _integracaoZen.RetornarListaRegistrosNfseFaturamentoZen(dataInicial, dataFinal, Movimentos.VENDAS)
+            Dim listaDeRegistros = _integracaoZen.RetornarListaRegistrosNfseFaturamentoZen(dataInicial, dataFinal, Movimentos.Saida)
 
             If listaDeRegistros Is Nothing OrElse Not listaDeRegistros.Any() Then
                 MsgBox("Nenhum registro encontrado no período.", MsgBoxStyle.Information, My.Application.Info.Title)

@@ -366,7 +366,7 @@ Partial Public Class frm_Importar_NFSe
     Private Sub CarregarConfiguracoesZen()
         ' Inicializa o contexto e o serviço de integração
         _contexto = IoC.Kernel.Get(Of BancoContexto)()
-        _integracaoZen = New Integracoes.Zen.IntegracaoZenServico(_contexto, Variaveis.Codigo_Filial, Variaveis.Codigo_Empresa, Variaveis.Codigo_Usuario)
+        _integracaoZen = New Mivorio.Empresarial.Negocios.Integracoes.Zen.IntegracaoZenServico(_contexto, Variaveis.Codigo_Filial, Variaveis.Codigo_Empresa, Variaveis.Codigo_Usuario)
 
         ' Inicializa o cronômetro e o controle de intervalo
         _timerPesquisaZenIntervalo = New TimeSpan()

@@ -149,7 +149,7 @@ Partial Public Class frm_Importar_NFe
 
     Private Sub InserirMultiplasParcelas(ByVal nomeTabela As String, ByVal codigoLancamento As String, ByVal parcela As NotasEmitidasParcelas)
         Dim codigoFormaPagamento As Integer
-        Dim intervalosPagamento As List(Of Mivorio.Empresarial.Entities.Financeiro.IntervaloFormaPagamento)
+        Dim intervalosPagamento As List(Of Mivorio.Empresarial.Entities.Faturamento.IntervaloFormaPagamento)
 
         ' Integer.Parse throws on an empty or non-numeric payment method field, and the exception
         ' reaches the caller's handler.

@@ -92,7 +92,7 @@ Partial Public Class frm_Importar_NFe
 					Dim Produto_Nao_Encontrado As Boolean = False
 					Dim notaJaImportada As String = ""
 
-					Dim xNFe = Nota.Where(Function(s) s.chave = Nr_Chave)
+					Dim xNFe = Nota.Where(Function(s) s.nChave = Nr_Chave)
 					Dim indiceNota As Integer = 0
 
 					Do While Not .EOF
@@ -318,7 +318,7 @@ Partial Public Class frm_Importar_NFe
 											If (_repositorioBase.BuscarPorQuery(Of Integer)($"SELECT CD_OPERACAO FROM TBL_TIPO_DOCUMENTOS WHERE CD_TIPODOCUMENTO = {txt_TipoDoc.Text}") = 0) Then
 												materialfornecedor = _contexto.BuscarTodosRegistros(Of MaterialFornecedor)(Function(x) x.CodigoMaterial = cd_produto AndAlso x.CodigoFornecedor = cd_Cliente_Fornecedor).FirstOrDefault
 												If materialfornecedor IsNot Nothing AndAlso (IsNumeric(materialfornecedor.CodigoUnidadeConversao)) Then
-													Dim unidade = _contexto.BuscarTodosRegistros(Of MaterialUnidade)(Function(x) x.Codigo = materialfornecedor.CodigoUnidadeConversao).FirstOrDefault
+													Dim unidade = _contexto.BuscarTodosRegistros(Of Mivorio.Empresarial.BD.Tabelas.Estoque.Cadastros.MaterialUnidade)(Function(x) x.Codigo = materialfornecedor.CodigoUnidadeConversao).FirstOrDefault
 													cdUnidadeConversao = If((Not unidade Is Nothing AndAlso IsNumeric(unidade.FatorConversao)), unidade.FatorConversao, "0")
 
 													If (CDbl(cdUnidadeConversao)) <= 0 Then

@@ -19,7 +19,7 @@ Partial Public Class frm_Importar_NFe
 
     Private Function ValidaFormaEmissao(codigoTipoDocumento As String)
 
-        Dim _tipo As TipoDocumento = _contexto.TiposDocumento.FirstOrDefault(Function(x) x.Codigo = CDbl(codigoTipoDocumento))
+        Dim _tipo As Mivorio.Empresarial.BD.Tabelas.TipoDocumento = _contexto.TiposDocumento.FirstOrDefault(Function(x) x.Codigo = CDbl(codigoTipoDocumento))
 
         If _tipo.NumeroFormaEmissao = 0 Then
             Return 1
@@ -31,7 +31,7 @@ Partial Public Class frm_Importar_NFe
 
 
     Private Function ValidarFilial(codigoCliente As Integer, codigoTipoDocumento As Integer) As Integer
-        Dim _tipo As TipoDocumento = _contexto.TiposDocumento.FirstOrDefault(Function(x) x.Codigo = codigoTipoDocumento)
+        Dim _tipo As Mivorio.Empresarial.BD.Tabelas.TipoDocumento = _contexto.TiposDocumento.FirstOrDefault(Function(x) x.Codigo = codigoTipoDocumento)
 
         If _tipo IsNot Nothing Then
             If _tipo.Transferencia = True Then

@@ -86,7 +86,7 @@ Partial Public Class frm_Importar_NFe
     Private _contexto As BancoContexto
 
     Private _integracaoZen As IntegracaoZenServico
-    Private _configurcaoCompras As Global.Mivorio.Empresarial.BD.Tabelas.Compras.ConfiguracaoCompra
+    Private _configurcaoCompras As Global.Mivorio.Empresarial.Entities.Compras.ConfiguracoesCompras
     Private _classificacaoTributariaServico As ClassificacaoTributariaServico
     Dim Nr_Regime_Apuracao_Custo As Integer
 

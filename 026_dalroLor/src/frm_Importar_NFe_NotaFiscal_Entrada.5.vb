@@ -71,7 +71,7 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
             .DataCadastro = _contexto.BuscarTodosRegistros(Of BD.Tabelas.NotaCompra).FirstOrDefault(Function(x) x.Codigo = codigoLancamento).DataCadastro,
             .UtilizouFormaPagamentoCabecalho = False,
             .Valor = _contexto.BuscarTodosRegistros(Of BD.Tabelas.NotaCompra).FirstOrDefault(Function(x) x.Codigo = codigoLancamento).Valor,
-            .TipoPagamento = _contexto.BuscarTodosRegistros(Of BD.Tabelas.Finaceiro.FinanceiroFormaPagamento).FirstOrDefault(Function(x) x.CodigoFormaPagamento = _contexto.BuscarTodosRegistros(Of BD.Tabelas.NotaCompra).FirstOrDefault(Function(y) y.Codigo = codigoLancamento).CodigoFormaPagamento).CodigoTipoPagamento
+            .TipoPagamento = _contexto.BuscarTodosRegistros(Of BD.Tabelas.FormaPagamento).FirstOrDefault(Function(x) x.Codigo = _contexto.BuscarTodosRegistros(Of BD.Tabelas.NotaCompra).FirstOrDefault(Function(y) y.Codigo = codigoLancamento).CodigoFormaPagamento).TipoPagamento
             }
 
         Return pagamento

@@ -124,7 +124,7 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
 
     Private _contexto As BancoContexto
 
-    Private _configurcaoCompras As ConfiguracaoCompra
+    Private _configurcaoCompras As Mivorio.Empresarial.Entities.Compras.ConfiguracoesCompras
 
     Private _loteServico As LoteServico
 

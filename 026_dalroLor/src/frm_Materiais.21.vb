@@ -268,7 +268,7 @@ Partial Public Class frm_Materiais
     Private Sub LotePadrãoPorFilialToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles LotePadrãoPorFilialToolStripMenuItem.Click
         If Not String.IsNullOrEmpty(txt_Material.Text) Then
             Try
-                Dim loteFilial As New FrmLotePadraoFilialMaterial(New Mivorio.Empresarial.Entities.Materiais.Material With {.CodigoMaterial = txt_Codigo.Text, .Descricao = txt_Material.Text})
+                Dim loteFilial As New FrmLotePadraoFilialMaterial(New Mivorio.Empresarial.Entities.Materiais.Material With {.Codigo = txt_Codigo.Text, .Descricao = txt_Material.Text})
                 Procedures.Centra_Detalhamento(loteFilial, 0)
             Catch ex As Exception
                 Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
@@ -278,7 +278,7 @@ Partial Public Class frm_Materiais
     Private Sub AlmoxarifadoPadrãoPorFilialToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AlmoxarifadoPadrãoPorFilialToolStripMenuItem.Click
         If Not String.IsNullOrEmpty(txt_Material.Text) Then
             Try
-                Dim loteFilial As New FrmAlmoxarifadoPadraoFilialMaterial(New Mivorio.Empresarial.Entities.Materiais.Material With {.CodigoMaterial = txt_Codigo.Text, .Descricao = txt_Material.Text})
+                Dim loteFilial As New FrmAlmoxarifadoPadraoFilialMaterial(New Mivorio.Empresarial.Entities.Materiais.Material With {.Codigo = txt_Codigo.Text, .Descricao = txt_Material.Text})
                 Procedures.Centra_Detalhamento(loteFilial, 0)
             Catch ex As Exception
                 Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)

@@ -152,7 +152,7 @@ Public Class frm_Materiais_Manutencao_Estoque_Auditado
             ' unchanged value. The lookup is then skipped when focus leaves that field after the
             ' search.
             If Me.ActiveControl IsNot Nothing Then
-                Mivorio.Empresarial.Bibliotecas.Variaveis.txt_DescCampo = Me.ActiveControl.Text
+                Variaveis.txt_DescCampo = Me.ActiveControl.Text
             End If
 
             frm_Principal.st_Status.Text = "Pronto."
@@ -170,7 +170,7 @@ Public Class frm_Materiais_Manutencao_Estoque_Auditado
             Dim Ds_Comando_Where As String = ""
             Dim Ds_Comando_SQL As String = ""
 
-            Ds_Comando_Where = "(CD_MATERIAL > 0) AND (CD_USUARIO = " & Mivorio.Empresarial.Bibliotecas.Variaveis.Codigo_Usuario & ")"
+            Ds_Comando_Where = "(CD_MATERIAL > 0) AND (CD_USUARIO = " & Variaveis.Codigo_Usuario & ")"
 
             Ds_Comando_SQL = "SELECT * FROM DBO.TMP_MATERIAIS_MANUTENCAO_ESTOQUE_AUDITADO WHERE (" & Ds_Comando_Where & ") ORDER BY CD_MATERIAL"
 
@@ -423,7 +423,7 @@ Public Class frm_Materiais_Manutencao_Estoque_Auditado
 
             ' The lookup is skipped when the text equals txt_DescCampo. Localizar and
             ' btn_Filial_Click set that value, so an unchanged field is not queried again.
-            If txt_SubGrupo.Text = Mivorio.Empresarial.Bibliotecas.Variaveis.txt_DescCampo Then Exit Sub
+            If txt_SubGrupo.Text = Variaveis.txt_DescCampo Then Exit Sub
 
             ' Only a single numeric code is looked up. Empty text or a ";"-separated list is not
             ' numeric, so the label is cleared and no error is shown. Lists are checked later by
@@ -473,7 +473,7 @@ Public Class frm_Materiais_Manutencao_Estoque_Auditado
 
     Private Sub btn_SubGrupo_Click(sender As Object, e As EventArgs) Handles btn_SubGrupo.Click
         Try
-            Mivorio.Empresarial.Bibliotecas.Variaveis.frm_Nome = Me.Name
+            Variaveis.frm_Nome = Me.Name
 
             Call Centra_Pesquisa(frm_PesqMateriais_SubGrupo, "frm_Materiais_SubGrupo", False, False)
         Catch ex As Exception
@@ -505,7 +505,7 @@ Public Class frm_Materiais_Manutencao_Estoque_Auditado
 
     Private Sub txt_Grupo_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Grupo.Validating
         Try
-            If txt_Grupo.Text = Mivorio.Empresarial.Bibliotecas.Variaveis.txt_DescCampo Then Exit Sub
+            If txt_Grupo.Text = Variaveis.txt_DescCampo Then Exit Sub
 
             If IsNumeric(txt_Grupo.Text) = True Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Grupo."
@@ -551,7 +551,7 @@ Public Class frm_Materiais_Manutencao_Estoque_Auditado
 
     Private Sub btn_Grupo_Click(sender As Object, e As EventArgs) Handles btn_Grupo.Click
         Try
-            Mivorio.Empresarial.Bibliotecas.Variaveis.frm_Nome = Me.Name
+            Variaveis.frm_Nome = Me.Name
 
             Call Centra_Pesquisa(frm_PesqMateriais_Grupo, "frm_Materiais_Grupo", False, False)
         Catch ex As Exception
@@ -583,7 +583,7 @@ Public Class frm_Materiais_Manutencao_Estoque_Auditado
 
     Private Sub txt_Produto_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Produto.Validating
         Try
-            If txt_Produto.Text = Mivorio.Empresarial.Bibliotecas.Variaveis.txt_DescCampo Then Exit Sub
+            If txt_Produto.Text = Variaveis.txt_DescCampo Then Exit Sub
 
             ' Changing the product clears the grid before the lookup, so rows from the previous
             ' filter are not shown next to the new code. The user's temp rows are not touched
@@ -634,7 +634,7 @@ Public Class frm_Materiais_Manutencao_Estoque_Auditado
 
     Private Sub btn_Produto_Click(sender As Object, e As EventArgs) Handles btn_Produto.Click
         Try
-            Mivorio.Empresarial.Bibliotecas.Variaveis.frm_Nome = Me.Name
+            Variaveis.frm_Nome = Me.Name
 
             Call Centra_Pesquisa(frm_PesqMateriais, "frm_Materiais", False, False)
         Catch ex As Exception
@@ -666,7 +666,7 @@ Public Class frm_Materiais_Manutencao_Estoque_Auditado
 
     Private Sub txt_Filial_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Filial.Validating
         Try
-            If txt_Filial.Text = Mivorio.Empresarial.Bibliotecas.Variaveis.txt_DescCampo Then Exit Sub
+            If txt_Filial.Text = Variaveis.txt_DescCampo Then Exit Sub
 
             ' Changing the branch clears the grid the same way as the product field.
             Ds_Pesquisa.Clear()
@@ -718,10 +718,10 @@ Public Class frm_Materiais_Manutencao_Estoque_Auditado
 
     Private Sub btn_Filial_Click(sender As Object, e As EventArgs) Handles btn_Filial.Click
         Try
-            Mivorio.Empresarial.Bibliotecas.Variaveis.frm_Nome = Me.Name
+            Variaveis.frm_Nome = Me.Name
             ' Setting txt_DescCampo to the current text makes txt_Filial_Validating skip its
             ' lookup while the text stays unchanged.
-            Mivorio.Empresarial.Bibliotecas.Variaveis.txt_DescCampo = txt_Filial.Text
+            Variaveis.txt_DescCampo = txt_Filial.Text
 
             Call Centra_Pesquisa(frm_PesqFilial, "frm_Filial", False, False)
         Catch ex As Exception
@@ -753,7 +753,7 @@ Public Class frm_Materiais_Manutencao_Estoque_Auditado
 
     Private Sub txt_Marca_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Marca.Validating
         Try
-            If txt_Marca.Text = Mivorio.Empresarial.Bibliotecas.Variaveis.txt_DescCampo Then Exit Sub
+            If txt_Marca.Text = Variaveis.txt_DescCampo Then Exit Sub
 
             If IsNumeric(txt_Marca.Text) = True Then
                 frm_Principal.st_Status.Text = "Aguarde... Marca."
@@ -798,7 +798,7 @@ Public Class frm_Materiais_Manutencao_Estoque_Auditado
 
     Private Sub btn_Marca_Click(sender As Object, e As EventArgs) Handles btn_Marca.Click
         Try
-            Mivorio.Empresarial.Bibliotecas.Variaveis.frm_Nome = Me.Name + "_Marca"
+            Variaveis.frm_Nome = Me.Name + "_Marca"
 
             Call Centra_Pesquisa(frm_PesqPadrao, "frm_Materiais_Marca", False, False)
         Catch ex As Exception

@@ -186,7 +186,7 @@ Partial Public Class frm_NotaFiscal_Entrada_Parcelas
     ''' </summary>
     Private Function VerificarRetencoesParcelas() As Boolean
 
-        Dim formaPagamento As Mivorio.Empresarial.Entities.FormaPagamento
+        Dim formaPagamento As Mivorio.Empresarial.BD.Tabelas.FormaPagamento
         formaPagamento = faturamentoRepositorio.ObterFormaPagamento(ed_FrPagto.Text)
 
         ' This local replaces the field of the same name, so each call builds a new service on a

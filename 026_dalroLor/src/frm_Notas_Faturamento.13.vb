@@ -63,7 +63,7 @@ Partial Public Class frm_Notas_Faturamento
     Private Sub btnIntegrarMivorioZen_Click(sender As Object, e As EventArgs) Handles btnIntegrarMivorioZen.Click
         ' Only an invoice whose entry is Autorizado and whose NF-e status is Integrado is sent to
         ' cloud storage. Other states make the click do nothing.
-        If _statusLancamento = Utilitarios.Enums.Faturamento.EStatusLancamento.Autorizado And _statusNfe = Utilitarios.Enums.Faturamento.EStatusNfe.Integrado Then
+        If _statusLancamento = Utilitarios.Enums.Faturamento.EStatusLancamento.Autorizada And _statusNfe = Utilitarios.Enums.Faturamento.EStatusNfe.Autorizada Then
             ' frm_Chamou is assigned before EnviarXmlQDrive runs, so it holds the "_Danfe"
             ' suffixed form name during that call.
             frm_Chamou = Me.Name & "_Danfe"

@@ -338,7 +338,7 @@ Partial Public Class frm_Notas_Faturamento
     Private Sub btn_Ajustar_Click(sender As Object, e As EventArgs) Handles btn_Ajustar.Click
         If IsNumeric(lbl_Cod.Text) Then
             ' Closed or cancelled invoices cannot be adjusted.
-            If {Mivorio.Empresarial.Utilitarios.Enums.Faturamento.EStatusLancamento.Fechada, Mivorio.Empresarial.Utilitarios.Enums.Faturamento.EStatusLancamento.Cancelada}.Contains(_statusLancamento) Then
+            If {Mivorio.Empresarial.Utilitarios.Enums.Faturamento.EStatusLancamento.Fechada, Mivorio.Empresarial.Utilitarios.Enums.Faturamento.EStatusLancamento.Cancelado}.Contains(_statusLancamento) Then
                 Exit Sub
             End If
 

@@ -41,7 +41,7 @@ Partial Public Class frm_Notas_Faturamento
     Public txt_Origem As New System.Windows.Forms.TextBox With {.Text = "1"}
     Dim _funcoesGenericasEnderecoEntrega As New FuncoesGenericasEnderecoEntrega
     Dim _funcoesGenericasLocalRetirada As New FuncoesGenericasLocalRetirada
-    Public listaSaldoPedido As New List(Of SaldoPedido)
+    Public listaSaldoPedido As New List(Of frm_Notas_Faturamento_Simplificado.SaldoPedido)
 
     Dim X_Conferencia_Produto As Boolean = False
     Dim X_Exibir_Pendecia_Financeira As Boolean = False

@@ -269,7 +269,7 @@ Partial Public Class frm_Notas_Faturamento
     Private Sub btnConsultaCotacaoDolar_Click(sender As Object, e As EventArgs) Handles btnConsultaCotacaoDolar.Click
         If (IsNumeric(lbl_Cod.Text) AndAlso IsNumeric(txt_Cliente.Text)) Then
             Loading_Inicia(False)
-            Dim valorCotacao = New IntegracaoTalroLix.IntegracaoTalroLix(Variaveis.Codigo_Empresa, Variaveis.Codigo_Filial, Variaveis.Codigo_Usuario, ObterCertificado()).BuscarCotacaoDolar(CInt(lbl_Cod.Text))
+            Dim valorCotacao = New IntegracaoTalroLix(Variaveis.Codigo_Empresa, Variaveis.Codigo_Filial, Variaveis.Codigo_Usuario, ObterCertificado()).BuscarCotacaoDolar(CInt(lbl_Cod.Text))
             ' A rate of zero or less leaves txt_VlCotacao and the totals unchanged.
             If (valorCotacao > 0) Then
                 txt_VlCotacao.Text = Format(valorCotacao, "Standard")
@@ -311,7 +311,7 @@ Partial Public Class frm_Notas_Faturamento
                 Dim codigoLancamento As Integer = CInt(lbl_Cod.Text)
                 ' A result with no value means no delivery date came back, and no message is
                 ' shown.
-                Dim dataEntrega? As Date = New IntegracaoTalroLix.IntegracaoTalroLix(Variaveis.Codigo_Empresa, Variaveis.Codigo_Filial, Variaveis.Codigo_Usuario, ObterCertificado()).EntregarVenda(codigoLancamento)
+                Dim dataEntrega? As Date = New IntegracaoTalroLix(Variaveis.Codigo_Empresa, Variaveis.Codigo_Filial, Variaveis.Codigo_Usuario, ObterCertificado()).EntregarVenda(codigoLancamento)
                 If (dataEntrega.HasValue) Then
                     MsgBox($"Venda entregue na data:{vbCrLf}{dataEntrega.Value}", MsgBoxStyle.Information, "TalroLix - Entrega da venda")
                 End If
@@ -328,7 +328,7 @@ Partial Public Class frm_Notas_Faturamento
             Dim codigoLancamento As Integer = CInt(lbl_Cod.Text)
             ' A result with no value means no cancellation date came back, and no message is
             ' shown.
-            Dim dataCancelamento? As Date = New IntegracaoTalroLix.IntegracaoTalroLix(Variaveis.Codigo_Empresa, Variaveis.Codigo_Filial, Variaveis.Codigo_Usuario, ObterCertificado()).CancelarVenda(codigoLancamento)
+            Dim dataCancelamento? As Date = New IntegracaoTalroLix(Variaveis.Codigo_Empresa, Variaveis.Codigo_Filial, Variaveis.Codigo_Usuario, ObterCertificado()).CancelarVenda(codigoLancamento)
             If (dataCancelamento.HasValue) Then
                 MsgBox($"Venda Cancelada:{vbCrLf}{dataCancelamento.Value}", MsgBoxStyle.Information, "TalroLix - Cancelamento Venda")
             End If

@@ -29,7 +29,7 @@ Partial Public Class frm_Notas_Faturamento
 
         Try
 
-            If Not _configuracaoNfse.X_Serie_NFSE Then
+            If Not X_Serie_NFSE Then
 
                 MsgBox("Série da Nota Fiscal não é Configurada para Emissão de NFS-e",
                        MsgBoxStyle.Exclamation,

@@ -381,7 +381,7 @@ Partial Public Class frm_Notas_Faturamento
                                     ' With no filial URL, the layout is the one named for the
                                     ' series of the note.
                                     Dim serieNota = _filialRepositorio.ObterSerieNota(txt_SerieNF.Text)
-                                    Centra_Relatorio(serieNota.NomeNotaVenda, "RPS.", "Relatório de RPS", Nothing, "", 0)
+                                    Centra_Relatorio(serieNota.DescricaoNomeNotaVendas, "RPS.", "Relatório de RPS", Nothing, "", 0)
                                 End If
                             Else
                                 ' When no API is used, the print address comes from

@@ -222,7 +222,7 @@ Partial Public Class frm_Notas_Faturamento
 
     Private _repositorio As Mivorio.Empresarial.DBO.RepositorioBaseEmpresarial
 
-    Private _formaPagamento As Mivorio.Empresarial.Entities.FormaPagamento
+    Private _formaPagamento As Mivorio.Empresarial.BD.Tabelas.FormaPagamento
 
     Private _lancamentoValidacoes As Mivorio.Empresarial.Negocios.Faturamento.LancamentoFormaPagamentoValidacoesServico
 

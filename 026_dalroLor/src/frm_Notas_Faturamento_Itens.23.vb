@@ -257,7 +257,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
         txt_Lote.Text = lote.CodigoLote
         lbl_Produto.Text = material.Descricao
         txt_Produto.Text = lote.CodigoMaterial
-        lbl_Unidade.Text = _bancoContexto.BuscarTodosRegistros(Of Mivorio.Empresarial.BD.Tabelas.MaterialUnidade)(Function(x) x.Codigo = material.CodigoUnidade).FirstOrDefault.Abreviatura
+        lbl_Unidade.Text = _bancoContexto.BuscarTodosRegistros(Of Mivorio.Empresarial.BD.Tabelas.Estoque.Cadastros.MaterialUnidade)(Function(x) x.Codigo = material.CodigoUnidade).FirstOrDefault.Abreviatura
         ' The item takes the lot's whole stock as its quantity.
         txt_NrQuantidade.Text = lote.NumeroEstoque
         ' For example, a unit price of 10.00, a quantity of 5 and 10% give a discount of 5.00. The

@@ -292,7 +292,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
                             ' Reached only when the branch has no web-service URL. The layout name
                             ' then comes from the note series record instead of a fixed rel_RPS
                             ' file.
-                            Call Centra_Relatorio(_filialRepositorio.ObterSerieNota(txt_SerieNF.Text).NomeNotaVenda, "RPS.", "Relatório de RPS", Nothing, "", 0)
+                            Call Centra_Relatorio(_filialRepositorio.ObterSerieNota(txt_SerieNF.Text).DescricaoNomeNotaVendas, "RPS.", "Relatório de RPS", Nothing, "", 0)
                         Else
                             System.Diagnostics.Process.Start(ObterUrlImpressaoIPM(txt_Codigo.Text))
                         End If
@@ -433,7 +433,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
                                 If Not String.IsNullOrEmpty(urlNfse) Then
                                     System.Diagnostics.Process.Start($"{urlNfse}")
                                 Else
-                                    Call Centra_Relatorio(_filialRepositorio.ObterSerieNota(txt_SerieNF.Text).NomeNotaVenda, "RPS.", "Relatório de RPS", Nothing, "", 0)
+                                    Call Centra_Relatorio(_filialRepositorio.ObterSerieNota(txt_SerieNF.Text).DescricaoNomeNotaVendas, "RPS.", "Relatório de RPS", Nothing, "", 0)
                                 End If
                             Case "5300108"
                                 Dim urlNfse = IoC.Kernel.Get(Of BancoContexto)().BuscarTodosRegistros(Of NotasFaturamento)(Function(x) x.cdLancamento = CType(Bloco_NFSe_Relatorio.Cod_Lancamento, Double)).FirstOrDefault().DescricaoLinkImpressaoRpsNfse
@@ -441,7 +441,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
                                 If Not String.IsNullOrEmpty(urlNfse) Then
                                     System.Diagnostics.Process.Start($"{urlNfse}")
                                 Else
-                                    Call Centra_Relatorio(_filialRepositorio.ObterSerieNota(txt_SerieNF.Text).NomeNotaVenda, "RPS.", "Relatório de RPS", Nothing, "", 0)
+                                    Call Centra_Relatorio(_filialRepositorio.ObterSerieNota(txt_SerieNF.Text).DescricaoNomeNotaVendas, "RPS.", "Relatório de RPS", Nothing, "", 0)
                                 End If
                             Case "4106902"
                                 Dim urlNfse = IoC.Kernel.Get(Of BancoContexto)().BuscarTodosRegistros(Of NotasFaturamento)(Function(x) x.cdLancamento = CType(Bloco_NFSe_Relatorio.Cod_Lancamento, Double)).FirstOrDefault().DescricaoLinkImpressaoRpsNfse
@@ -449,7 +449,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
                                 If Not String.IsNullOrEmpty(urlNfse) Then
                                     System.Diagnostics.Process.Start($"{urlNfse}")
                                 Else
-                                    Call Centra_Relatorio(_filialRepositorio.ObterSerieNota(txt_SerieNF.Text).NomeNotaVenda, "RPS.", "Relatório de RPS", Nothing, "", 0)
+                                    Call Centra_Relatorio(_filialRepositorio.ObterSerieNota(txt_SerieNF.Text).DescricaoNomeNotaVendas, "RPS.", "Relatório de RPS", Nothing, "", 0)
                                 End If
                         End Select
                 End Select

@@ -378,7 +378,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
         ' Details open only for a saved record with a numeric client and a status past Novo.
         If IsNumeric(lbl_Cod.Text) _
         AndAlso IsNumeric(txt_Cliente.Text) _
-        And _statusLancamento > EStatusLancamento.Novo Then
+        And _statusLancamento > EStatusLancamento.Indefinido Then
             Dim detalhamentoProcessoTalroLix As New frmNotasFaturamentoTalroLix(lbl_Cod.Text)
             detalhamentoProcessoTalroLix.ShowDialog()
         End If
@@ -440,7 +440,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
             If VerificarIntegracaoTalroLix() _
             AndAlso IsNumeric(lbl_Cod.Text) _
             AndAlso IsNumeric(txt_Cliente.Text) _
-            AndAlso _statusLancamento > EStatusLancamento.Novo _
+            AndAlso _statusLancamento > EStatusLancamento.Indefinido _
             AndAlso ed_NFE.Text.Trim() <> "" Then
 
                 ProcessarVendaTalroLix()

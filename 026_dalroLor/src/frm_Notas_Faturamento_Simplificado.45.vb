@@ -355,7 +355,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
             End If
 
             ' If the user confirms selling without stock, the item is accepted anyway.
-            If _loteServico.MensagemInclusaoSemEstoque(False, codigoProduto, estoque, quantidadeSolicitada, natureza.CodigoCme) Then Return True
+            If _loteServico.MensagemInclusaoSemEstoque(False, codigoProduto, estoque, quantidadeSolicitada, natureza.Codigo) Then Return True
 
             Provider_Erro(frm_Principal.ErrorProvider, txt_Lote, "Quantidade em lote indisponível!", ErrorIconAlignment.MiddleLeft)
 

@@ -234,7 +234,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                 Controla_Botoes(4)
                 ' This appends to the status text already set by the status updates above, so it
                 ' must come after them.
-                If {EStatusNfe.DenegadaIRRE, EStatusNfe.DenegadoPorIRRE}.Contains(_statusNfe) Then
+                If {EStatusNfe.Denegada301, EStatusNfe.Denegada302}.Contains(_statusNfe) Then
                     lbl_Status.Text += " [ NF-e DENEGADA ]."
                 End If
 

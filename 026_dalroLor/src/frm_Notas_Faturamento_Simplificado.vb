@@ -333,7 +333,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
     Dim _volumeSaldoCota As Decimal
 
 
-    Private _formaPagamento As Mivorio.Empresarial.Entities.FormaPagamento
+    Private _formaPagamento As Mivorio.Empresarial.BD.Tabelas.FormaPagamento
 
     Private _lancamentoValidacoes As LancamentoFormaPagamentoValidacoesServico
     Private _validacaoFormaPagamento As Mivorio.Empresarial.Entities.Faturamento.Parametros.RetornoValidacaoFormaPagamento

@@ -25,7 +25,7 @@ Partial Public Class frm_Orcamentos
         Dim ObsInfoNF As String = "", ExigeOrdemCompra As String
         Dim CustoMedioItem As Decimal
 
-        Dim dadosItens As IEnumerable(Of NotaFiscalItem)
+        Dim dadosItens As IEnumerable(Of Mivorio.Empresarial.BD.Tabelas.NotaFiscalItens)
 
         Dim quantidadeItens As Integer, quantidadeServicos As Integer
 

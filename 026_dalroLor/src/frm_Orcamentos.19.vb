@@ -159,7 +159,7 @@ Partial Public Class frm_Orcamentos
     Private Sub ValidaMultiplaClassificacoes(codigoCliente As String, codigoLancamento As String, nomeTabela As String, nomeCampo As String)
 
         Try
-            If Not String.IsNullOrEmpty(codigoCliente) AndAlso _entidadeRepositorio.ObterMultiplasClassificacoes().Where(Function(c) c.CD_ENTIDADE = codigoCliente).Count > 0 Then
+            If Not String.IsNullOrEmpty(codigoCliente) AndAlso _entidadeRepositorio.ObterMultiplasClassificacoes().Where(Function(c) c.CodigoEntidade = codigoCliente).Count > 0 Then
                 MsgBox("ATENÇÃO!" & vbCrLf & "Este cliente possúi multiplas formas de classificação, escolha uma.", MsgBoxStyle.Information, My.Application.Info.Title)
                 txtUltimaClassificacao.Text = AtualizaMultiplasClassificacoes(codigoCliente, codigoLancamento, nomeTabela, nomeCampo)
             End If

@@ -256,7 +256,7 @@ Partial Public Class frm_Orcamentos
             .sqlPesquisa = "SELECT CD_TIPO_PEDIDO,DS_TIPO_PEDIDO FROM TBL_TIPO_PEDIDO"
         End With
 
-        Dim formularioPesquisaGenerica As New Mivorio.FormBase.frmPesquisaPadraoPraticagem(parametrosPesquisa) With {
+        Dim formularioPesquisaGenerica As New frmPesquisaPadraoPraticagem(parametrosPesquisa) With {
             .WindowState = FormWindowState.Normal,
             .Size = New System.Drawing.Size(356, 317),
             .StartPosition = FormStartPosition.CenterScreen,

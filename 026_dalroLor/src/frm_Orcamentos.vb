@@ -246,7 +246,7 @@ Partial Public Class frm_Orcamentos
     ''' </summary>
     Private _faturamentoConfiguracao As Mivorio.Empresarial.Repositorio.Faturamentos.FaturamentoRepositorio
 
-    Private _formaPagamento As Mivorio.Empresarial.Entities.FormaPagamento
+    Private _formaPagamento As Mivorio.Empresarial.BD.Tabelas.FormaPagamento
     Private _repositorioFaturamento As Mivorio.Empresarial.Repositorio.Faturamentos.FaturamentoRepositorio
     ''' <summary>
     ''' This field has the same type as _lancamentoServico. Setting one does not set the other, so

@@ -271,7 +271,7 @@ Partial Public Class frm_Orcamentos_Itens
 
                 ' When MensagemInclusaoSemEstoque returns True the item is allowed despite the
                 ' shortage. Otherwise the lot field is flagged and inclusion is refused.
-                Dim existeMensagemLoteSemEstoque As Boolean = _loteServico.MensagemInclusaoSemEstoque(validaNaturezaCompraEstoque, codigoProduto, estoque, quantidadeSolicitada, naturezaSelecionada.CodigoCme)
+                Dim existeMensagemLoteSemEstoque As Boolean = _loteServico.MensagemInclusaoSemEstoque(validaNaturezaCompraEstoque, codigoProduto, estoque, quantidadeSolicitada, naturezaSelecionada.Codigo)
                 If existeMensagemLoteSemEstoque Then
                     Return True
                 End If
@@ -298,7 +298,7 @@ Partial Public Class frm_Orcamentos_Itens
         Dim produto = _materialRepositorio.BuscarMaterial(lote.CodigoMaterial)
         Me.txt_Produto.Text = lote.CodigoMaterial
         Me.lbl_Produto.Text = produto.Descricao
-        Me.lbl_Unidade.Text = _contexto.BuscarTodosRegistros(Of BD.Tabelas.MaterialUnidade)(Function(x) x.Codigo = produto.CodigoUnidade).FirstOrDefault().Abreviatura
+        Me.lbl_Unidade.Text = _contexto.BuscarTodosRegistros(Of BD.Tabelas.Estoque.Cadastros.MaterialUnidade)(Function(x) x.Codigo = produto.CodigoUnidade).FirstOrDefault().Abreviatura
         ' Each lot's NumeroEstoque becomes the quantity of its own line.
         Me.txt_NrQuantidade.Text = lote.NumeroEstoque
         Me.txt_Lote.Text = lote.CodigoLote

@@ -370,7 +370,7 @@ Partial Public Class frm_Orcamentos_Itens
             ' The empty Promocao is created after CD_NOME_PROMOCAO is written, so the promotion
             ' date reads below never touch Nothing.
             If Promocao Is Nothing Then
-                Promocao = New Mivorio.Empresarial.Design.ViewModels.Orcamento.Promocao
+                Promocao = New Promocao
             End If
 
             If IsDate(txt_DtEntrega.Text) Then

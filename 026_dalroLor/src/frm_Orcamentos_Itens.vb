@@ -180,7 +180,7 @@ Partial Public Class frm_Orcamentos_Itens
     ''' This field is Nothing until a promotion is loaded. Read its members only after checking it
     ''' is set.
     ''' </summary>
-    Private Promocao As Entities.Faturamento.Promocao
+    Private Promocao As Promocao
     Private X_Produto_Condicao_Especial As Boolean
     Private Ds_Mensagem_Promocao As String
     Private X_Valida_Estoque As Boolean
@@ -195,7 +195,7 @@ Partial Public Class frm_Orcamentos_Itens
     ''' Starts at 0 and is Public, so any caller can overwrite the value this form holds.
     ''' </summary>
     Public MetroQuadradoCalculado As Decimal
-    Dim produto As Entities.Produto
+    Dim produto As Produto
     Dim autorizaValorInferiorMinimoCarteira As Boolean
     ''' <summary>
     ''' Decimal fields here default to 0 until assigned, so any calculation that reads them first

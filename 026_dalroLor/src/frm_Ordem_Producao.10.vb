@@ -248,7 +248,7 @@ Partial Public Class frm_Ordem_Producao
                                     ,'{Replace(item.DescricaoMaterial, "'", "''")}',{item.QuantidadeProduzida.ToString.Replace(",", ".")},{Codigo_Usuario}
                                     ,'{Replace(lbl_Status.Text, "'", "''")}','{Replace(txt_DtEntrada.Text, "'", "''")}',	{Val(ed_Filial.Text)},'{Replace(lbl_Filial.Text, "'", "''")}')")
 
-            Dim consumosProduzidos = New List(Of Mivorio.Empresarial.BD.Tabelas.Materiais.MaterialConsumo)
+            Dim consumosProduzidos = New List(Of Mivorio.Empresarial.Entities.Materiais.MaterialConsumo)
             Dim materiaisTabela = New List(Of Mivorio.Empresarial.BD.Tabelas.Materiais.MateriaisFichaTecnica)
 
             consumosProduzidos = _ordemProducaoServico.BuscarOrdemProducaoConsumo(item.CodigoMaterial, lbl_Cod.Text)

@@ -72,7 +72,7 @@ Partial Public Class frm_Ordem_Producao
                                     ,'{TextoSql(lbl_Status.Text)}','{TextoSql(txt_DtEntrada.Text)}',	{CLng(ed_Filial.Text)},'{TextoSql(lbl_Filial.Text)}')")
             End If
 
-            Dim listaMaterialConsumo = New List(Of MaterialConsumo)
+            Dim listaMaterialConsumo = New List(Of Mivorio.Empresarial.Entities.Materiais.MaterialConsumo)
             Dim listaFichaMateriais As List(Of MateriaisFichaTecnica) = New List(Of MateriaisFichaTecnica)
 
             ' Either a consumption record for this order or a technical sheet is enough to
@@ -125,7 +125,7 @@ Partial Public Class frm_Ordem_Producao
                                     ,'{TextoSql(lbl_Status.Text)}','{TextoSql(txt_DtEntrada.Text)}',	{CLng(ed_Filial.Text)},'{TextoSql(lbl_Filial.Text)}')")
 
                     End If
-                    Dim listaMaterialConsumo = New List(Of MaterialConsumo)
+                    Dim listaMaterialConsumo = New List(Of Mivorio.Empresarial.Entities.Materiais.MaterialConsumo)
                     Dim listaFichaMateriais As List(Of MateriaisFichaTecnica) = New List(Of MateriaisFichaTecnica)
 
                     If _ordemProducaoServico.BuscarOrdemProducaoConsumo(.Fields("CD_MATERIAL").Value, CInt(lbl_Cod.Text)).Count > 0 Then

@@ -270,12 +270,12 @@ Partial Public Class frm_Ordem_Producao_Cascata
 
     Private Sub BuscarItensOP()
         'Buscar Codigo da Ficha Técnica
-        Dim MaterialConsumo As List(Of Mivorio.Empresarial.BD.Tabelas.Materiais.MaterialConsumo)
+        Dim MaterialConsumo As List(Of Mivorio.Empresarial.Entities.Materiais.MaterialConsumo)
         Dim MateriaisFTecnica As List(Of MateriaisFichaTecnica)
 
         'Verifica se Tem Conteúdo no Grid
         If dgv_Produtos_Produzido.Rows.Count > 0 Then
-            MaterialConsumo = New List(Of Mivorio.Empresarial.BD.Tabelas.Materiais.MaterialConsumo)
+            MaterialConsumo = New List(Of Mivorio.Empresarial.Entities.Materiais.MaterialConsumo)
             MateriaisFTecnica = New List(Of MateriaisFichaTecnica)
 
             ' The detail grid is cleared and rebuilt from CurrentRow each time a produced item is

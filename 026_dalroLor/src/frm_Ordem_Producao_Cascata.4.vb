@@ -61,14 +61,14 @@ Partial Public Class frm_Ordem_Producao_Cascata
         ' With no produced row there is no CurrentRow to expand, so the detail grid is left
         ' untouched.
         If dgv_Produtos_Produzido.Rows.Count > 0 Then
-            Dim ListaConsumo As List(Of Mivorio.Empresarial.BD.Tabelas.Materiais.MaterialConsumo)
-            ListaConsumo = New System.Collections.Generic.List(Of BD.Tabelas.Materiais.MaterialConsumo)
+            Dim ListaConsumo As List(Of Mivorio.Empresarial.Entities.Materiais.MaterialConsumo)
+            ListaConsumo = New System.Collections.Generic.List(Of Mivorio.Empresarial.Entities.Materiais.MaterialConsumo)
 
-            Dim ListaFichaTecnica As List(Of BD.Tabelas.Materiais.MateriaisFichaTecnica)
-            Dim ListaFichaTecnica2 As List(Of BD.Tabelas.Materiais.MateriaisFichaTecnica)
-            ListaFichaTecnica = New System.Collections.Generic.List(Of BD.Tabelas.Materiais.MateriaisFichaTecnica)
+            Dim ListaFichaTecnica As List(Of Tabelas.Materiais.MateriaisFichaTecnica)
+            Dim ListaFichaTecnica2 As List(Of Tabelas.Materiais.MateriaisFichaTecnica)
+            ListaFichaTecnica = New System.Collections.Generic.List(Of Tabelas.Materiais.MateriaisFichaTecnica)
             ListaFichaTecnica = _ordemProducaoServico.BuscarMateriasFichaTecnica(dgv_Produtos_Produzido.CurrentRow.Cells("CD_MATERIAL_PRODUZIR").Value)
-            ListaFichaTecnica2 = New System.Collections.Generic.List(Of BD.Tabelas.Materiais.MateriaisFichaTecnica)
+            ListaFichaTecnica2 = New System.Collections.Generic.List(Of Tabelas.Materiais.MateriaisFichaTecnica)
 
             dgv_Detalhamento.Rows.Clear()
             If ListaFichaTecnica.Count > 0 Then

@@ -27,7 +27,7 @@ Partial Public Class frm_Ordem_Producao_Cascata
 
             Dim resgatarFichasMaterias As Object = _ordemProducaoServico.BuscarMaterialProduzido(OrdemProducao.Codigo)
 
-            Dim listaMaterialConsumoOrdemProducao As New List(Of MaterialConsumo)
+            Dim listaMaterialConsumoOrdemProducao As New List(Of Mivorio.Empresarial.Entities.Materiais.MaterialConsumo)
             Dim listaMaterialConsumoFichaTecnica As New List(Of MateriaisFichaTecnica)
 
             ' Reset before each validation run; geraFilho returns at once while this is False.
@@ -237,7 +237,7 @@ Partial Public Class frm_Ordem_Producao_Cascata
             frm_Principal.st_Status.Text = "Aguarde... Validando quantidades de estoque."
             Application.DoEvents()
 
-            Dim listaMaterialConsumoOrdemProducao As New List(Of MaterialConsumo)
+            Dim listaMaterialConsumoOrdemProducao As New List(Of Mivorio.Empresarial.Entities.Materiais.MaterialConsumo)
             Dim listaMaterialConsumoFichaTecnica As New List(Of MateriaisFichaTecnica)
 
             ' Both branches run the same check. They differ only in whether it runs: the order
@@ -331,7 +331,7 @@ Partial Public Class frm_Ordem_Producao_Cascata
 
             Dim resgatarFichasMaterias As Object = _ordemProducaoServico.BuscarMaterialProduzido(OrdemProducao.Codigo)
 
-            Dim listaMaterialConsumoOrdemProducao As New List(Of MaterialConsumo)
+            Dim listaMaterialConsumoOrdemProducao As New List(Of Mivorio.Empresarial.Entities.Materiais.MaterialConsumo)
             Dim listaMaterialConsumoFichaTecnica As New List(Of MateriaisFichaTecnica)
 
             ProgressBar1.Minimum = 0

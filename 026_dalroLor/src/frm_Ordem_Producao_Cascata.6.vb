@@ -64,7 +64,7 @@ Partial Public Class frm_Ordem_Producao_Cascata
                                     lbl_Filial.Text)
                 End If
 
-                Dim listaPI As New List(Of Tabelas.Materiais.MaterialConsumo)
+                Dim listaPI As New List(Of Mivorio.Empresarial.Entities.Materiais.MaterialConsumo)
                 Dim listaASS As New List(Of Tabelas.Materiais.MateriaisFichaTecnica)
 
                 listaPI = _ordemProducaoServico.BuscarOrdemProducaoConsumo(item.CodigoMaterial, OrdemProducao.Codigo)
@@ -119,7 +119,7 @@ Partial Public Class frm_Ordem_Producao_Cascata
                                     lbl_Filial.Text)
                     End If
 
-                    Dim listaPI As New List(Of Tabelas.Materiais.MaterialConsumo)
+                    Dim listaPI As New List(Of Mivorio.Empresarial.Entities.Materiais.MaterialConsumo)
                     Dim listaASS As New List(Of Tabelas.Materiais.MateriaisFichaTecnica)
 
                     listaPI = _ordemProducaoServico.BuscarOrdemProducaoConsumo(ObjRs.Fields("CD_MATERIAL").Value, lbl_Cod.Text)

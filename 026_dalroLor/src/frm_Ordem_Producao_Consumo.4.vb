@@ -56,10 +56,10 @@ Partial Public Class frm_Ordem_Producao_Consumo
                 If Not IsNumeric(txt_Lote.Text) Then
                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_Lote, "Código do Lote é Obrigatório.",
                                        ErrorIconAlignment.MiddleLeft)
-                ElseIf _materialRepositorio.BuscarQuantidadeDisponivelLote(CInt(Variaveis.Codigo_Empresa),
-                                                                           CInt(Variaveis.Codigo_Filial),
-                                                                           CInt(txt_Produto.Text),
-                                                                           CInt(txt_Lote.Text)) = 0 Then
+                ElseIf _materialRepositorio.ObterNumeroEstoqueLote(CInt(txt_Produto.Text),
+                                                                           CInt(txt_Lote.Text),
+                                                                           CInt(Variaveis.Codigo_Empresa),
+                                                                           CInt(Variaveis.Codigo_Filial)) = 0 Then
                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_Lote,
                                        "O lote não tem quantide diponível para ser usado.",
                                        ErrorIconAlignment.MiddleLeft)

@@ -1419,7 +1419,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
 
             MsgBox(Msg, MsgBoxStyle.OkOnly + MsgBoxStyle.Information, My.Application.Info.Title)
 
-            Dim itensNota As IEnumerable(Of NotaFiscalItem) = _repositorioFaturamento.ObterItens(CInt(strCodLancamentoNotas))
+            Dim itensNota As IEnumerable(Of Mivorio.Empresarial.BD.Tabelas.NotaFiscalItens) = _repositorioFaturamento.ObterItens(CInt(strCodLancamentoNotas))
             Dim servicosNota As IEnumerable(Of NotaFiscalServicoItem) = _repositorioFaturamento.ObterServicos(CInt(strCodLancamentoNotas))
 
             Dim quantidadeItensNota As Integer = If(itensNota IsNot Nothing, itensNota.Count(), 0)

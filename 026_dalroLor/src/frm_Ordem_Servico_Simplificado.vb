@@ -348,7 +348,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
     ''' Private and Nothing until assigned; this applies to each field down to the end of the class.
     ''' </summary>
     Private Repositorio As DBO.RepositorioBase
-    Private _formaPagamento As Mivorio.Empresarial.Entities.FormaPagamento
+    Private _formaPagamento As Mivorio.Empresarial.BD.Tabelas.FormaPagamento
     Private _lancamentoValidacoes As LancamentoFormaPagamentoValidacoesServico
     Private _validacaoFormaPagamento As RetornoValidacaoFormaPagamento
 End Class

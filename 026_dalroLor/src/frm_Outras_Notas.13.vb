@@ -57,7 +57,7 @@ Partial Public Class frm_Outras_Notas
             Dim valorEntrAdiantamento = If(String.IsNullOrEmpty(ed_Lancamento_Faturamento.Text), 0, New Mivorio.Empresarial.Negocios.Faturamento.PagamentoLancamentoServico(
                           Mivorio.Empresarial.Entities.Faturamento.OrigemPagamento.TituloCarteiraCobranca,
                           Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento.Pagar, CInt(ed_Lancamento_Faturamento.Text)).CalcularValorPagamentos())
-            Dim Tipo_Documento = _contexto.BuscarTodosRegistros(Of TipoDocumento)(
+            Dim Tipo_Documento = _contexto.BuscarTodosRegistros(Of Mivorio.Empresarial.BD.Tabelas.TipoDocumento)(
                                Function(x) x.Codigo = CDbl(txt_TipoDoc.Text)).
                                FirstOrDefault()
 

@@ -13,8 +13,8 @@ Partial Public Class frm_Outras_Notas
     ''' <summary>
     ''' Public so other forms can set the statuses before this one is shown; each starts as Padrao.
     ''' </summary>
-    Public _statusLancamento As EStatusLancamento = EStatusLancamento.Padrao
-    Public _statusLancamentoFicticio As EStatusLancamento = EStatusLancamento.Padrao
+    Public _statusLancamento As EStatusLancamento = EStatusLancamento.Indefinido
+    Public _statusLancamentoFicticio As EStatusLancamento = EStatusLancamento.Indefinido
     Public _statusNfe As EStatusNfe = EStatusNfe.NaoEnviada
     ''' <summary>
     ''' Each form instance gets its own unopened recordsets, so two open forms do not share a

@@ -196,7 +196,7 @@ Partial Public Class frm_Outras_Notas
             Dim existeProdutoControlado =
                 _notaFiscalVendaServico.ValidarExisteMaterialControladoTransporteSemLicenca(codigoLancamento,
                                                                                              codigoTransportadora,
-                                                                                             Mivorio.Empresarial.Entities.Faturamento.OrigemLancamento _
+                                                                                             Mivorio.Empresarial.Negocios.Fcp.Enum.OrigemLancamento _
                                                                                                  .OutrasNotas)
 
             If existeProdutoControlado Then

@@ -91,7 +91,7 @@ Partial Public Class frm_Outras_Notas
 
             ' The EDoc upload depends on the status left by Documento_NFE. If dadosIntegracao is
             ' Nothing, the condition is false and the upload is skipped.
-            If dadosIntegracao?.integrarAutomaticamente = True AndAlso _statusNfe = EStatusNfe.Autorizadaeenviadoedoc Then
+            If dadosIntegracao?.integrarAutomaticamente = True AndAlso _statusNfe = EStatusNfe.Autorizada Then
 
                 Loading_Inicia(False)
 

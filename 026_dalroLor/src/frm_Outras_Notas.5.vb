@@ -98,7 +98,7 @@ Partial Public Class frm_Outras_Notas
                 ' Localizar above reloads _statusLancamento, so this check sees the stored status.
                 ' Records with CD_ORIGEM_DADOS = 2 skip the block and may be deleted even when
                 ' finalized.
-                If {Faturamento.EStatusLancamento.Finalizada, Faturamento.EStatusLancamento.FinalizadoParcial}.Contains(_statusLancamento) And (Not CD_ORIGEM_DADOS = 2) Then
+                If {Faturamento.EStatusLancamento.Finalizado, Faturamento.EStatusLancamento.FinalizadoParcial}.Contains(_statusLancamento) And (Not CD_ORIGEM_DADOS = 2) Then
                     MsgBox("ATENÇÃO! STATUS DO LANÇAMENTO NÃO PERMITE EXCLUSÃO!", vbExclamation, My.Application.Info.Title)
                     Exit Sub
                 End If

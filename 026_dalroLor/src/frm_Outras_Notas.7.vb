@@ -30,7 +30,7 @@ Partial Public Class frm_Outras_Notas
                 itemNota.CodigoMaterial,
                 itemNota.CodigoCme,
                 CInt(txt_Entidade.Text),
-                OrigemLancamento.Faturamento,
+                OrigemLancamento.OutrasNotas,
                 UsarUnidadeMedidaMaterial:=True)
         Next
     End Sub

@@ -415,7 +415,7 @@ Partial Public Class frm_Outras_Notas
                 If Not IsNumeric(Me.txt_SerieNF.Text) Then
                     ' CType on txt_TipoDoc throws when the box is not numeric, and the Catch below
                     ' handles it.
-                    serieNota = _contexto.BuscarTodosRegistros(Of TipoDocumento).FirstOrDefault(Function(t) t.Codigo = CType(Me.txt_TipoDoc.Text, Integer) AndAlso t.Ativo)?.CodigoSeriaNota
+                    serieNota = _contexto.BuscarTodosRegistros(Of Mivorio.Empresarial.BD.Tabelas.TipoDocumento).FirstOrDefault(Function(t) t.Codigo = CType(Me.txt_TipoDoc.Text, Integer) AndAlso t.Ativo)?.CodigoSeriaNota
 
                     If serieNota IsNot Nothing AndAlso IsNumeric(serieNota) AndAlso serieNota.Value > 0 Then
                         st_Serie = serieNota.Value
@@ -459,8 +459,8 @@ Partial Public Class frm_Outras_Notas
                 ' The denial marker is added to whatever status text was loaded above for the two
                 ' denial statuses.
                 If New EStatusNfe() {
-                    EStatusNfe.DenegadaUsoIndevido,
-                    EStatusNfe.DenegadaIrregularidadeFornecedorDescredenciado
+                    EStatusNfe.Denegada302,
+                    EStatusNfe.Denegada301
                     }.Contains(Me._statusNfe) Then
                     Me.lbl_Status.Text &= " [ NF-e DENEGADA ]."
                 End If
@@ -479,7 +479,7 @@ Partial Public Class frm_Outras_Notas
             If Not String.IsNullOrEmpty(txtUltimaClassificacao.Text) Then
                 ' The classification description is added to the entity label built above, so this
                 ' step must stay after that block.
-                lbl_Entidade.Text &= $" - {_entidadeRepositorio.ObterMultiplasClassificacoes.Where(Function(t) t.NumeroClassificacao = Convert.ToInt32(txtUltimaClassificacao.Text)).Select(Function(t) $"{t.Descricao}").FirstOrDefault}"
+                lbl_Entidade.Text &= $" - {_entidadeRepositorio.ObterMultiplasClassificacoes.Where(Function(t) t.CodigoClassificacao = Convert.ToInt32(txtUltimaClassificacao.Text)).Select(Function(t) $"{t.DescricaoClassificacao}").FirstOrDefault}"
             End If
 
             ' The active control's text is kept unless the form was opened from the registration

@@ -24,7 +24,7 @@ Partial Public Class frm_Outras_Notas_Dinamico
             End If
             ' Called before any of the _...Nf fields are read below.
             ObterDadosNf(notaFiscal)
-            Dim tipoDocumento As TipoDocumento = _contexto.BuscarTodosRegistros(Of TipoDocumento)(Function(x) x.Codigo = _tipoDocumentoNf).FirstOrDefault
+            Dim tipoDocumento As Mivorio.Empresarial.BD.Tabelas.TipoDocumento = _contexto.BuscarTodosRegistros(Of Mivorio.Empresarial.BD.Tabelas.TipoDocumento)(Function(x) x.Codigo = _tipoDocumentoNf).FirstOrDefault
             ' Return types 1 to 4 settle against the referenced note. Any other type, or an
             ' unknown document type, uses the imported billing note.
             _codigoNotaFaturamento = If(tipoDocumento?.CodigoTipoDevolucao = 1 OrElse tipoDocumento?.CodigoTipoDevolucao = 2 OrElse tipoDocumento?.CodigoTipoDevolucao = 3 OrElse tipoDocumento?.CodigoTipoDevolucao = 4, notaFiscal.CodigoNotaReferencia, notaFiscal.CodigoNotaFaturamentoImportada)

@@ -13,7 +13,7 @@ Imports Mivorio.Empresarial.Repositorio.Faturamentos.OutrasNotas
 Partial Public Class frm_Outras_Notas_Itens
     Inherits System.Windows.Forms.Form
 
-    Dim _statusLancamento As Enums.Faturamento.EStatusLancamento = Enums.Faturamento.EStatusLancamento.NaoGerado
+    Dim _statusLancamento As Enums.Faturamento.EStatusLancamento = Enums.Faturamento.EStatusLancamento.Indefinido
     Dim _statusNfe As Enums.Faturamento.EStatusNfe = Enums.Faturamento.EStatusNfe.NaoEnviada
     ''' <summary>
     ''' Tax rates are kept as text and must be converted before any arithmetic.

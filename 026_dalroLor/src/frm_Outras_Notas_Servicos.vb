@@ -123,7 +123,7 @@ Partial Public Class frm_Outras_Notas_Servicos
     ''' Both status fields start at the NE member of their enums. Code that reads them sees NE until
     ''' something assigns another value.
     ''' </summary>
-    Dim _statusLancamento As EStatusLancamento = EStatusLancamento.NE
+    Dim _statusLancamento As EStatusLancamento = EStatusLancamento.Indefinido
     Dim _statusNfe As EStatusNfe = EStatusNfe.NaoEnviada
     ''' <summary>
     ''' Each form instance creates its own Recordsets here, and they start closed. Reading fields or

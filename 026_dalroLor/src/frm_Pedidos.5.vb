@@ -349,7 +349,7 @@ Partial Class frm_Pedidos
         If frm_Principal.st_UF.ToString <> UF_Cliente Then
             Return TipoDestinoMovimentacao.Interestadual
         ElseIf frm_Principal.st_UF.ToString = UF_Cliente Then
-            Return TipoDestinoMovimentacao.Estadual
+            Return TipoDestinoMovimentacao.Interna
         End If
 
         Return TipoDestinoMovimentacao.Exterior

@@ -192,9 +192,9 @@ Partial Public Class frm_Pedidos_Balcao
         Dim destinoOperacao As TipoDestinoMovimentacao
 
         If ufVendedor = ufCliente Then
-            destinoOperacao = TipoDestinoMovimentacao.UfOrigem
+            destinoOperacao = TipoDestinoMovimentacao.Interna
         Else
-            destinoOperacao = TipoDestinoMovimentacao.OutroEstado
+            destinoOperacao = TipoDestinoMovimentacao.Interestadual
         End If
         Return destinoOperacao
     End Function

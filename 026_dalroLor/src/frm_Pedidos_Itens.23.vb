@@ -81,7 +81,7 @@ Partial Public Class frm_Pedidos_Itens
 
         txt_Produto.Text = lote.CodigoMaterial
         lbl_Produto.Text = dcs.Descricao
-        lbl_Unidade.Text = _contexto.BuscarTodosRegistros(Of MaterialUnidade)(Function(x) x.Codigo = dcs.CodigoUnidade).FirstOrDefault().Abreviatura
+        lbl_Unidade.Text = _contexto.BuscarTodosRegistros(Of Mivorio.Empresarial.BD.Tabelas.Estoque.Cadastros.MaterialUnidade)(Function(x) x.Codigo = dcs.CodigoUnidade).FirstOrDefault().Abreviatura
         txt_NrQuantidade.Text = lote.NumeroEstoque
         txt_Lote.Text = lote.CodigoLote
         txt_VlUnitario.Text = valorUnitario

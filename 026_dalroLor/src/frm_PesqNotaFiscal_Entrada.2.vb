@@ -61,7 +61,7 @@ Partial Public Class frm_PesqNotaFiscal_Entrada
 
                 ' Without this permission the user sees only invoices entered under their own
                 ' code.
-                If Not usuario.VisualizarLancamentosOutrosUsuarios Then
+                If Not usuario.VisualizarLancamentosFinanceirosOutrosUsuarios Then
 
                     X_Filtro += String.Format(" AND (CD_USUARIO = {0})", Codigo_Usuario)
 

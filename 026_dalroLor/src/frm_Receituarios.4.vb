@@ -57,7 +57,7 @@ Partial Public Class frm_Receituarios
 
         ' Changes are allowed only while the linked invoice is Pendente or Cancelada. Any other
         ' status locks the item.
-        Return {EStatusLancamento.Pendente, EStatusLancamento.Cancelada}.Contains(statusReceituario)
+        Return {EStatusLancamento.Pendente, EStatusLancamento.Cancelado}.Contains(statusReceituario)
 
     End Function
 

@@ -375,7 +375,7 @@ Partial Public Class frm_Requisicao
             ' The copy's issue date comes from LancamentoServico for the loaded requisition, not
             ' from the source row. It is worked out before the transaction opens, so a failure
             ' here leaves nothing to roll back.
-            Dim dataEmissao As Date = New Mivorio.Empresarial.Negocios.Faturamento.LancamentoServico(Of Mivorio.Empresarial.Entities.Faturamento.Requisicoes.Requisicao)(
+            Dim dataEmissao As Date = New Mivorio.Empresarial.Negocios.Faturamento.LancamentoServico(Of Mivorio.Empresarial.Dominio.Entidades.Requisicoes.Requisicao)(
                 Mivorio.Empresarial.DBO.RepositorioBaseEmpresarial.ObterInstancia,
                 CInt(lbl_Cod.Text)).RetornarDataEmissaoConformePeriodoContabil()
 

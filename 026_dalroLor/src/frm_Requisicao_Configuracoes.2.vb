@@ -23,7 +23,7 @@ Partial Public Class frm_Requisicao_Configuracoes
             System.Windows.Forms.Application.DoEvents()
 
             With Me.TbPermissoes
-                .ActiveConnection = Me.ConexaoBd.CnBanco
+                .ActiveConnection = ConexaoBd.CnBanco
                 ' A client-side cursor fetches the whole result when the recordset opens.
                 .CursorLocation = CursorLocationEnum.adUseClient
             End With

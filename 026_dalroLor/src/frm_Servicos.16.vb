@@ -573,7 +573,7 @@ Partial Public Class frm_Servicos
 
             ' ">" binds tighter than "=", so this reads (CodigoMaterial > 0) = False. For example,
             ' CodigoMaterial 0 exits, and 15 opens the dialog.
-            If _servico?.CodigoMaterial > 0 = False Then
+            If _servico?.Codigo > 0 = False Then
                 Exit Sub
             End If
 

@@ -27,8 +27,8 @@ Partial Public Class frm_Servicos
     Private Function ObterPermitirCodigoIdentificacaoDuplicado() As Boolean
 
         ' Obter as configurações padrão do sistema
-        Dim oConfiguracoesSistema As Mivorio.Empresarial.Dominio.Entidades.ConfiguracoesPadraoSistema =
-            RepositorioBaseEmpresarial.ObterInstancia.BuscarPorQueryGerador(Of Mivorio.Empresarial.Dominio.Entidades.ConfiguracoesPadraoSistema)(1)
+        Dim oConfiguracoesSistema As Mivorio.Empresarial.Entities.Padroes.ConfiguracoesPadraoSistema =
+            RepositorioBaseEmpresarial.ObterInstancia.BuscarPorQueryGerador(Of Mivorio.Empresarial.Entities.Padroes.ConfiguracoesPadraoSistema)(1)
 
         ' Retornar se o código de identificação duplicado é permitido
         Return Not If(oConfiguracoesSistema?.xPermitirCodIdentificacaoIgualDetalhamento, False)

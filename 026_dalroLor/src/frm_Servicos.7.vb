@@ -22,7 +22,7 @@ Partial Public Class frm_Servicos
         ' The values are taken from the recordset's current row. The recordset has to be
         ' positioned on the located service before this call.
         _servico = New Material() With {
-            .CodigoMaterial = TbServicos.Fields("CD_MATERIAL").Value,
+            .Codigo = TbServicos.Fields("CD_MATERIAL").Value,
             .Descricao = TbServicos.Fields("DS_MATERIAL").Value,
             .DescricaoNf = TbServicos.Fields("DS_MATERIAL_NF").Value,
             .ValorVenda = TbServicos.Fields("VL_VENDA").Value,

@@ -209,7 +209,7 @@ Partial Public Class nfe
   Private Function ItemUsaCreditoPresumido(codigoCme As Integer, codigoCstIbsCbs As String, codigoClassificacaoTributariaIbsCbs As String) As Boolean
     ' Both the CME and the tax classification must flag presumed credit. A missing record on
     ' either side returns False.
-    Dim cme As Cme = _contextoBase.BuscarTodosRegistros(Of Cme)(Function(x) x.CodigoCme = codigoCme).FirstOrDefault()
+    Dim cme As Cme = _contextoBase.BuscarTodosRegistros(Of Cme)(Function(x) x.Codigo = codigoCme).FirstOrDefault()
     If cme Is Nothing Then Return False
 
     Dim classificacaoTributaria As ClassificacaoTributaria =

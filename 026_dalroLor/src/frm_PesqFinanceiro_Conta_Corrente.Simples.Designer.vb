@@ -1,0 +1,9 @@
+' The layout of frm_PesqFinanceiro_Conta_Corrente, whose designer is not in the files: Designer_Simples builds it from the declared controls.
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
+Partial Class frm_PesqFinanceiro_Conta_Corrente
+
+    Private Sub InitializeComponent()
+        Montar_Tela(Me, "Pesquisa de Contas Correntes")
+    End Sub
+
+End Class
