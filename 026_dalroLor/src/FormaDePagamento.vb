@@ -5,7 +5,6 @@ Imports ADODB
 ''' A limit of 0 means no limit.
 ''' </summary>
 Public Class FormaDePagamento
-    Public Property Cd_Forma_Pagamento As Integer
     Public Property Pr_Indice_Venda As Decimal
     Public Property Pr_Maximo_Desconto As Decimal
     Public Property Vl_Maximo_Desconto As Decimal
@@ -15,7 +14,6 @@ Public Class FormaDePagamento
 
     ''' <summary>Reads the method's limits; an unknown code leaves them all 0.</summary>
     Public Sub New(ByVal CodigoFormaPagamento As Integer)
-        Cd_Forma_Pagamento = CodigoFormaPagamento
         Try
             Dim Rst As ADODB.Recordset = Executar_Consulta("SELECT PR_INDICE_VENDA, PR_MAXIMO_DESCONTO, VL_MAXIMO_DESCONTO FROM DBO.TBL_FINANCEIRO_FORMAS_PAGAMENTO WHERE CD_FORMA_PAGAMENTO = ?", CodigoFormaPagamento)
             With Rst

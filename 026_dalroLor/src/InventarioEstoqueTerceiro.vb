@@ -11,7 +11,6 @@ Public Class InventarioEstoqueTerceiro
     Public Property Dt_Cadastro As Date
     Public Property Dt_Atualizacao As Date
     Public Property Ds_Obs As String
-    Public Property Cd_Usuario As Integer
     Public Property Cd_UsuarioAt As Integer
 End Class
 

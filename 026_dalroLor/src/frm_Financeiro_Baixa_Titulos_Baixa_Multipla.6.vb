@@ -26,7 +26,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
                 Codigo_Filial As Integer
             Dim vendaLancamentoComissao As Mivorio.Empresarial.Dominio.Entidades.NotasFaturamento
 
-            Dim _recebimentoHistoricoCaixa = _financeiroRepositorio.ObterHistoricoCaixa(New Usuario With {.Codigo = Variaveis.Codigo_Usuario}, 0)
+            Dim _recebimentoHistoricoCaixa = _financeiroRepositorio.ObterHistoricoCaixa(New Mivorio.Empresarial.Entities.Usuarios.Usuario With {.Codigo = Variaveis.Codigo_Usuario}, 0)
 
             Dim codigoContaCorrenteUsuario As Integer? = _repositorioUsuario.ObterUsuario(Integer.Parse((Variaveis.Codigo_Usuario))).CodigoContaCorrente
 

@@ -336,7 +336,7 @@ Partial Public Class frm_Importar_NFe
 											If (IsNumeric(rs_nota_itens.Fields("CD_CME").Value)) AndAlso (rs_nota_itens.Fields("CD_CME").Value > 0) Then
 												cde_cme = rs_nota_itens.Fields("CD_CME").Value
 												If (String.IsNullOrEmpty(rs_nota_itens.Fields("DS_CME").Value)) Then
-													ds_cme = (New Cme(GetConnectionString)).BuscarDescricaoCME(cde_cme)
+													ds_cme = (New Mivorio.Empresarial.Servico.Cme(GetConnectionString)).BuscarDescricaoCME(cde_cme)
 												Else
 													ds_cme = rs_nota_itens.Fields("DS_CME").Value
 												End If
