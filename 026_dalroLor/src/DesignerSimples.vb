@@ -154,6 +154,13 @@ Friend Module Designer_Simples
         Next
     End Sub
 
+    ''' <summary>Fills each combo with the items whose order the code's SelectedIndex counts on.</summary>
+    Friend Sub Itens_Combo(ByVal Itens() As Object, ParamArray Combos() As ComboBox)
+        For Each Combo In Combos
+            Combo.Items.AddRange(Itens)
+        Next
+    End Sub
+
     ''' <summary>Name and caption from the field's name (captions only on labels, buttons, boxes and menu items).</summary>
     Private Sub Nomear(ByVal Objeto As Object, ByVal Nome As String)
         Dim Texto = Nome.Substring(Nome.IndexOf("_"c) + 1).Replace("_", " ")

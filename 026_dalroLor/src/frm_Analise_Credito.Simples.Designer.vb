@@ -4,6 +4,8 @@ Partial Class frm_Analise_Credito
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Montar_Tela(Me, "Análise de Crédito")
+        ' The items the code selects by position.
+        Itens_Combo({"Não", "Sim"}, cmb_Utiliza_DDA, cmbContaPoupanca, cmbContaPadrao)
     End Sub
 
 End Class

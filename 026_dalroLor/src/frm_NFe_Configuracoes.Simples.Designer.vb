@@ -4,6 +4,8 @@ Partial Class frm_NFe_Configuracoes
 
     Private Sub InitializeComponent()
         Montar_Tela(Me, "Configurações da NF-e")
+        ' The items the code selects by position.
+        Itens_Combo({"Não", "Sim"}, cmb_Recepcao_Eventos, cmbHabilitaNotaTecnica)
     End Sub
 
 End Class

@@ -4,6 +4,8 @@ Partial Class frm_Outras_Notas_Itens
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Montar_Tela(Me, "Itens da Nota Fiscal")
+        ' The items the code selects by position.
+        Itens_Combo({"Não", "Sim"}, cmbIndicadorDoacao)
     End Sub
 
 End Class

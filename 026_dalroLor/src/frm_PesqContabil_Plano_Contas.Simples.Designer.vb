@@ -4,6 +4,9 @@ Partial Class frm_PesqContabil_Plano_Contas
 
     Private Sub InitializeComponent()
         Montar_Tela(Me, "Pesquisa do Plano de Contas")
+        ' The items the code selects by position.
+        Itens_Combo({"INICIANDO EM", "CONTENDO"}, cmb_Metodo)
+        Itens_Combo({"CÓDIGO", "CONTA", "CPF / CNPJ", "CLASSIFICAÇÃO", "CONTA VINCULADA"}, cmb_Campos)
     End Sub
 
 End Class

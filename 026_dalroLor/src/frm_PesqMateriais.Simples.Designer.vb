@@ -34,6 +34,10 @@ Partial Class frm_PesqMateriais
         Colunas(dgv_Genericos, NR_QUANTIDADE_PRE_VENDA_SIMILAR)
         Colunas(dgv_Codigos_Identificacao, CD_ID_CODIGO_IDENTIFICACAO, CD_ITEM_CODIGO_IDENTIFICACAO,
             CD_MATERIAL_CODIGO_IDENTIFICACAO, DS_MATERIAL_CODIGO_IDENTIFICACAO, CD_IDENTIFICACAO_CODIGO_IDENTIFICACAO)
+        ' The items the code selects by position.
+        Itens_Combo({"INICIANDO EM", "CONTENDO", "QUALQUER TEXTO"}, cmb_Metodo)
+        Itens_Combo({"CÓDIGO", "DESCRIÇÃO", "DESCRIÇÃO NF", "CÓDIGO DE BARRAS", "CÓDIGO IDENTIFICAÇÃO", "SUBGRUPO", "MARCA",
+            "OBSERVAÇÃO", "CÓDIGO INTELIGENTE", "TIPO ITEM", "TIPO", "FORNECEDOR", "CÓDIGO NO FORNECEDOR", "MEDIDA"}, cmb_Campos)
     End Sub
 
 End Class

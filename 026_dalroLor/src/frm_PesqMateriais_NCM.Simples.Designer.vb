@@ -4,6 +4,9 @@ Partial Class frm_PesqMateriais_NCM
 
     Private Sub InitializeComponent()
         Montar_Tela(Me, "Pesquisa de NCM")
+        ' The items the code selects by position.
+        Itens_Combo({"INICIANDO EM", "CONTENDO"}, cmb_Metodo)
+        Itens_Combo({"NCM", "DESCRIÇÃO", "ALÍQUOTA"}, cmb_Campos)
     End Sub
 
 End Class
