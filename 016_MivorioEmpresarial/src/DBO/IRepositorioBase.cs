@@ -1,3 +1,4 @@
+using System;
 using System.Collections.Generic;
 
 namespace Mivorio.Empresarial.DBO
@@ -5,8 +6,9 @@ namespace Mivorio.Empresarial.DBO
     /// <summary>
     /// SQL access the repositories and services are built on: queries mapped to T by column name (or
     /// alias), to a scalar, or to a dynamic row; commands; inserts returning the new identity.
+    /// Disposable, so a caller may hold one in a Using block.
     /// </summary>
-    public interface IRepositorioBase
+    public interface IRepositorioBase : IDisposable
     {
         /// <summary>The first row, as a dynamic object with one member per column; null when none.</summary>
         dynamic BuscarPorQuery(string query);

@@ -96,6 +96,11 @@ namespace Mivorio.Empresarial.DBO
                 return contexto.Inserir(objeto);
         }
 
+        /// <summary>Each call opens and closes its own connection, so the repository holds nothing to release.</summary>
+        public virtual void Dispose()
+        {
+        }
+
         /// <summary>
         /// SELECT of T's mapped table with each mapped column aliased to its member, so the rows map
         /// back to T; the condition is the caller's SQL.

@@ -1,22 +1,15 @@
-using System;
-
 namespace Mivorio.Empresarial.Repositorio
 {
     /// <summary>
     /// The SQL repository the screens and integrations create for themselves: DBO.RepositorioBase on
     /// the program's database.
     /// </summary>
-    public class RepositorioBase : DBO.RepositorioBase, IDisposable
+    public class RepositorioBase : DBO.RepositorioBase
     {
         /// <summary>The first row of T's table that the caller's clause (WHERE ..., ORDER BY ...) picks; default when none.</summary>
         public T Buscar<T>(string clausula)
         {
             return BuscarPorQuery<T>($"{GerarSelect<T>(null)} {clausula}");
-        }
-
-        /// <summary>Each call opens and closes its own connection, so the repository holds nothing to release.</summary>
-        public void Dispose()
-        {
         }
     }
 }

@@ -98,6 +98,11 @@ namespace Mivorio.Empresaria.DBO.Repositorios
             return Convert.ToInt32(afetados ?? 0);
         }
 
+        /// <summary>The connection is the screen's, which closes it itself.</summary>
+        public void Dispose()
+        {
+        }
+
         /// <summary>Runs the INSERT on SQL Server (the program's ADODB connection) and returns its identity.</summary>
         public int Inserir(string comando)
         {

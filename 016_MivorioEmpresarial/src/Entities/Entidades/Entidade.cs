@@ -18,5 +18,16 @@ namespace Mivorio.Empresarial.Entities.Entidades
 
         /// <summary>X_ENTIDADE_PUBLICA: a public body or a cooperative.</summary>
         public TipoEntidadePublica EntidadePublica { get; set; }
+
+        public string NomeFantasia { get; set; }
+
+        /// <summary>The seller's commission rates: PR_COMISSAO_VENDEDOR, PR_COMISSAO (products), PR_COMISSAO_SERV (services).</summary>
+        public decimal ComissaoVendedor { get; set; }
+        public decimal ComissaoProduto { get; set; }
+        public decimal ComissaoServico { get; set; }
+
+        /// <summary>PR_DESC_BOLETO and NR_DIAS_DESCONTO_BOLETO: the bank-slip discount granted to the customer.</summary>
+        public decimal PercentualDescontoBoleto { get; set; }
+        public int NumerodiasDescontoBoleto { get; set; }
     }
 }

@@ -9,5 +9,14 @@ namespace Mivorio.Empresarial.Entities.Materiais
         Nao = 0,
         Arma = 1,
         Municao = 2,
+
+        // The names the screens use: a weapon is controlled by serial number, ammunition by lot.
+        ControlePorSerie = Arma,
+        ControlePorLote = Municao,
+        Possui = Arma,
+        Simples = Arma,
+        Federal = Arma,
+        Controlado = Arma,
+        Sim = Arma,
     }
 }

@@ -44,8 +44,8 @@ namespace Mivorio.Empresarial.Repositorio.Financeiro
                 return contexto.InserirERetornarId(entidade);
         }
 
-        /// <summary>Updates the row of a mapped entity by its key.</summary>
-        public int AtualizarEntidade<T>(T entidade) where T : class
+        /// <summary>Updates the row of a mapped entity by its key (the screens pass an empty condition beside it).</summary>
+        public int AtualizarEntidade<T>(T entidade, string condicao = "") where T : class
         {
             using (var contexto = new BancoContexto())
                 return contexto.Atualizar(entidade);

@@ -27,5 +27,13 @@ namespace Mivorio.Empresarial.Repositorio.Faturamentos.Orcamentos
                         new DataParameter("orcamento", codigoOrcamento))
                     .Select(item => item.ToString()).ToList();
         }
+
+        /// <summary>The quotation's items' total before discount (the sum of TBL_ORCAMENTOS_ITENS.VL_TOTAL, VL_TOTAL_LIQUIDO being after it); 0 when none.</summary>
+        public decimal ObterValorTotalSemDesconto(int codigoOrcamento)
+        {
+            using (var contexto = new BancoContexto())
+                return contexto.Query<decimal?>("SELECT SUM(VL_TOTAL) FROM TBL_ORCAMENTOS_ITENS WHERE CD_ORCAMENTO = @orcamento",
+                    new DataParameter("orcamento", codigoOrcamento)).FirstOrDefault() ?? 0m;
+        }
     }
 }

@@ -33,6 +33,12 @@ namespace Mivorio.Empresarial.Repositorio.Faturamentos.Pedidos
             return _contexto.GetTable<TabelaPrecoItem>().Where(x => x.CodigoTabelaPreco == codigoTabelaPreco).ToList();
         }
 
+        /// <summary>Deletes all the price list's items (before a file is imported into it); returns how many.</summary>
+        public int ExcluirItensTabelaPreco(int codigoTabelaPreco)
+        {
+            return _contexto.GetTable<TabelaPrecoItem>().Where(x => x.CodigoTabelaPreco == codigoTabelaPreco).Delete();
+        }
+
         public TabelaPrecoApi BuscarTabelaPrecoIntegracaoApi(int codigoEmpresa, int codigoFilial, int codigoTabelaPreco)
         {
             return _contexto.GetTable<TabelaPrecoApi>().FirstOrDefault(x => x.CodigoEmpresa == codigoEmpresa && x.CodigoFilial == codigoFilial && x.CodigoTabelaPreco == codigoTabelaPreco);

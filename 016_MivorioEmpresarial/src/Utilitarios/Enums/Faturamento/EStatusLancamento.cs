@@ -6,6 +6,8 @@ namespace Mivorio.Empresarial.Utilitarios.Enums.Faturamento
     /// </summary>
     public enum EStatusLancamento
     {
+        /// <summary>No status yet: an entry not saved.</summary>
+        Indefinido = 0,
         Normal = 1,
         Cancelado = 2,
         Excluido = 3,

@@ -1,0 +1,87 @@
+using System;
+using System.Data.SqlClient;
+using Mivorio.Empresarial.BD;
+
+namespace Mivorio.Empresarial.Servico
+{
+    /// <summary>
+    /// A user's rights (TBL_USUARIOS and its access tables), read through the given SQL Server connection
+    /// string, or the program's configured database when none is given.
+    /// </summary>
+    public class Usuario
+    {
+        private readonly string _conexao;
+
+        public Usuario()
+            : this(ConfiguracaoConexao.ObterStringConexao(ConfiguracaoConexao.ObterConfiguracao()))
+        {
+        }
+
+        public Usuario(string conexao)
+        {
+            _conexao = conexao;
+        }
+
+        /// <summary>Whether the user is an administrator (X_ADMINISTRADOR).</summary>
+        public bool VerificaUsuarioAdmin(int codigoUsuario)
+        {
+            var administrador = Consultar("SELECT X_ADMINISTRADOR FROM DBO.SEL_USUARIOS_PESQUISA_SIMPLIFICADA WHERE CD_CODUSUARIO = @usuario",
+                new SqlParameter("@usuario", codigoUsuario));
+            return administrador != null && administrador != DBNull.Value && Convert.ToBoolean(administrador);
+        }
+
+        /// <summary>The department of the user's registration (CD_DEPARTAMENTO), or null when it has none.</summary>
+        public int? BuscarDepartamentoCadastroUsuario(int codigoUsuario)
+        {
+            var departamento = Consultar("SELECT CD_DEPARTAMENTO FROM DBO.SEL_USUARIOS WHERE CD_CODUSUARIO = @usuario",
+                new SqlParameter("@usuario", codigoUsuario));
+            return departamento == null || departamento == DBNull.Value ? (int?)null : Convert.ToInt32(departamento);
+        }
+
+        /// <summary>Whether the branch is among the user's allowed branches (TBL_USUARIOS_ACESSOS_FILIAIS).</summary>
+        public bool ValidarAcessoFilialUsuario(int codigoUsuario, int codigoFilial)
+        {
+            return Convert.ToInt32(Consultar("SELECT COUNT(*) FROM DBO.TBL_USUARIOS_ACESSOS_FILIAIS WHERE CD_USUARIO = @usuario AND CD_FILIAL = @filial",
+                new SqlParameter("@usuario", codigoUsuario), new SqlParameter("@filial", codigoFilial))) > 0;
+        }
+
+        /// <summary>Whether the department is among the user's allowed departments (TBL_USUARIOS_DEPARTAMENTOS_PERMISSOES).</summary>
+        public bool ValidarPermissaoDepartamentoUsuario(int codigoUsuario, int codigoDepartamento)
+        {
+            return Convert.ToInt32(Consultar("SELECT COUNT(*) FROM DBO.TBL_USUARIOS_DEPARTAMENTOS_PERMISSOES WHERE CD_CODUSUARIO = @usuario AND CD_DEPARTAMENTO = @departamento",
+                new SqlParameter("@usuario", codigoUsuario), new SqlParameter("@departamento", codigoDepartamento))) > 0;
+        }
+
+        /// <summary>
+        /// Gives the branch to the user's allowed branches (TBL_USUARIOS_ACESSOS_FILIAIS), as the access screen seeds
+        /// them from TBL_EMPRESAS_FILIAIS; user 0 gives it to every user. Users who already have it are left as they are.
+        /// </summary>
+        public void GravarUsuariosPermissoesFiliais(int codigoFilial, int codigoEmpresa, int codigoUsuario)
+        {
+            using (var conexao = new SqlConnection(_conexao))
+            using (var comando = new SqlCommand(
+                "INSERT INTO DBO.TBL_USUARIOS_ACESSOS_FILIAIS (CD_FILIAL, DS_FILIAL, CD_USUARIO) " +
+                "SELECT F.CD_FILIAL, F.DS_FILIAL, U.CD_CODUSUARIO FROM DBO.TBL_EMPRESAS_FILIAIS F CROSS JOIN DBO.TBL_USUARIOS U " +
+                "WHERE F.CD_FILIAL = @filial AND F.CD_EMPRESA = @empresa AND (@usuario = 0 OR U.CD_CODUSUARIO = @usuario) " +
+                "AND NOT EXISTS (SELECT 1 FROM DBO.TBL_USUARIOS_ACESSOS_FILIAIS A WHERE A.CD_FILIAL = F.CD_FILIAL AND A.CD_USUARIO = U.CD_CODUSUARIO)", conexao))
+            {
+                comando.Parameters.AddWithValue("@filial", codigoFilial);
+                comando.Parameters.AddWithValue("@empresa", codigoEmpresa);
+                comando.Parameters.AddWithValue("@usuario", codigoUsuario);
+                conexao.Open();
+                comando.ExecuteNonQuery();
+            }
+        }
+
+        private object Consultar(string sql, params SqlParameter[] parametros)
+        {
+            using (var conexao = new SqlConnection(_conexao))
+            using (var comando = new SqlCommand(sql, conexao))
+            {
+                comando.Parameters.AddRange(parametros);
+                conexao.Open();
+                return comando.ExecuteScalar();
+            }
+        }
+    }
+}
