@@ -166,29 +166,15 @@ Partial Public Class boleto
         Return If(IsDBNull(Rs.Fields(Nome).Value), "", CStr(Rs.Fields(Nome).Value))
     End Function
 
-    Private Shared Function Comando(ByVal Sql As String, ByVal Valores() As Object) As Command
-        Dim Cmd As New Command
-        Cmd.ActiveConnection = CnBanco
-        Cmd.CommandText = Sql
-        For Each Valor As Object In Valores
-            Dim Tipo As DataTypeEnum = DataTypeEnum.adVarChar
-            If TypeOf Valor Is Long OrElse TypeOf Valor Is Integer Then Tipo = DataTypeEnum.adBigInt
-            If TypeOf Valor Is Double Then Tipo = DataTypeEnum.adDouble
-            If TypeOf Valor Is Date Then Tipo = DataTypeEnum.adDBTimeStamp
-            Cmd.Parameters.Append(Cmd.CreateParameter("", Tipo, ParameterDirectionEnum.adParamInput, If(TypeOf Valor Is String, Math.Max(1, Len(Valor)), 0), If(IsDBNull(Valor), Nothing, Valor)))
-        Next
-        Return Cmd
-    End Function
-
     Private Shared Function Abrir(ByVal Sql As String, ParamArray Valores() As Object) As Recordset
         Dim Rs As New Recordset
         Rs.CursorLocation = CursorLocationEnum.adUseClient
-        Rs.Open(Comando(Sql, Valores), , CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockReadOnly)
+        Rs.Open(Comando_Parametros(Sql, Valores), , CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockReadOnly)
         Return Rs
     End Function
 
     Private Shared Sub Executar(ByVal Sql As String, ParamArray Valores() As Object)
-        Comando(Sql, Valores).Execute()
+        Comando_Parametros(Sql, Valores).Execute()
     End Sub
 
 End Class

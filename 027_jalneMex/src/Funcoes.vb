@@ -150,4 +150,22 @@ Public Module Funcoes
         Return CStr(DV)
     End Function
 
+    ''' <summary>
+    ''' Command on CnBanco with one input parameter per "?" of Sql, typed from each value.
+    ''' </summary>
+    Friend Function Comando_Parametros(ByVal Sql As String, ByVal Valores() As Object) As Command
+        Dim Cmd As New Command
+        Cmd.ActiveConnection = CnBanco
+        Cmd.CommandText = Sql
+        For Each Valor As Object In Valores
+            Dim Tipo As DataTypeEnum = DataTypeEnum.adVarChar
+            If TypeOf Valor Is Long OrElse TypeOf Valor Is Integer Then Tipo = DataTypeEnum.adBigInt
+            If TypeOf Valor Is Double Then Tipo = DataTypeEnum.adDouble
+            If TypeOf Valor Is Date Then Tipo = DataTypeEnum.adDBTimeStamp
+            If TypeOf Valor Is Byte() Then Tipo = DataTypeEnum.adLongVarBinary
+            Cmd.Parameters.Append(Cmd.CreateParameter("", Tipo, ParameterDirectionEnum.adParamInput, If(TypeOf Valor Is String, Math.Max(1, Len(Valor)), 0), If(IsDBNull(Valor), Nothing, Valor)))
+        Next
+        Return Cmd
+    End Function
+
 End Module

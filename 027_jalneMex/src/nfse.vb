@@ -462,26 +462,12 @@ Public Class nfse
         Return If(IsDBNull(Valor) OrElse Valor Is Nothing, 0D, CDec(Valor)).ToString("0.00", Globalization.CultureInfo.InvariantCulture)
     End Function
 
-    Private Shared Function Comando(Sql As String, Valores() As Object) As Command
-        Dim Cmd As New Command
-        Cmd.ActiveConnection = CnBanco
-        Cmd.CommandText = Sql
-        For Each V As Object In Valores
-            Dim Tipo As DataTypeEnum = DataTypeEnum.adVarChar
-            If TypeOf V Is Long OrElse TypeOf V Is Integer Then Tipo = DataTypeEnum.adBigInt
-            If TypeOf V Is Date Then Tipo = DataTypeEnum.adDBTimeStamp
-            If TypeOf V Is Byte() Then Tipo = DataTypeEnum.adLongVarBinary
-            Cmd.Parameters.Append(Cmd.CreateParameter("", Tipo, ParameterDirectionEnum.adParamInput, If(TypeOf V Is String, Math.Max(1, Len(V)), 0), V))
-        Next
-        Return Cmd
-    End Function
-
     Private Shared Function Consulta(Sql As String, ParamArray Valores() As Object) As Recordset
-        Return Comando(Sql, Valores).Execute()
+        Return Comando_Parametros(Sql, Valores).Execute()
     End Function
 
     Private Shared Sub Executa(Sql As String, ParamArray Valores() As Object)
-        Comando(Sql, Valores).Execute()
+        Comando_Parametros(Sql, Valores).Execute()
     End Sub
 
     ''' <summary>First column of the first row, as text; "" when there is none.</summary>
