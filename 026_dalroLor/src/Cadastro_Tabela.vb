@@ -35,14 +35,14 @@ Public MustInherit Class Cadastro_Tabela
         Me.ClientSize = New Size(760, 420)
         Me.KeyPreview = True
         pnl_Campos = Painel_Campos(Me)
-        Linha(pnl_Campos, "Código", txt_Codigo, lbl_Cod)
+        Linha_Tela(pnl_Campos, "Código", txt_Codigo, lbl_Cod)
         Barra_Botoes(Me, btn_Novo, btn_Pesquisar, btn_Salvar, btn_Excluir, New ToolStripSeparator, btn_Sair)
     End Sub
 
     ''' <summary>Adds a row for a column: its caption, its control and any controls beside it (a search button, a description).</summary>
     Protected Sub Campo(ByVal Rotulo As String, ByVal Coluna As String, ByVal Controle As Control, ParamArray Outros() As Control)
         Campos.Add(New KeyValuePair(Of String, Control)(Coluna, Controle))
-        Linha(pnl_Campos, Rotulo, {Controle}.Concat(Outros).ToArray())
+        Linha_Tela(pnl_Campos, Rotulo, {Controle}.Concat(Outros).ToArray())
     End Sub
 
     ''' <summary>Fills the descriptions beside the codes after a record is loaded (lookups of the screen).</summary>

@@ -37,9 +37,9 @@ Public MustInherit Class Carta_Correcao_Eletronica
         Me.KeyPreview = True
         dgv_Cartas = Grade(Me, "dgv_Cartas")
         Dim Campos = Painel_Campos(Me, 190)
-        Linha(Campos, "Lançamento / Chave", ed_Lancamento, ed_Chave)
-        Linha(Campos, "Carta (Item)", ed_Item)
-        Linha(Campos, "Correção", txt_Correcao)
+        Linha_Tela(Campos, "Lançamento / Chave", ed_Lancamento, ed_Chave)
+        Linha_Tela(Campos, "Carta (Item)", ed_Item)
+        Linha_Tela(Campos, "Correção", txt_Correcao)
         Barra_Botoes(Me, btn_Novo, btn_Salvar, btn_Gerar_XML, New ToolStripSeparator, btn_Sair)
     End Sub
 

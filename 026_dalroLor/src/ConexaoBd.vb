@@ -10,6 +10,8 @@ Public Module ConexaoBd
   Public Const DB_STATE_OPEN As Integer = &H1
   Public NomeConexaoSelecionada As String
     Public connectionCrystal As String
+    '** Cadeia de conexão ADO.NET (SqlClient) ao mesmo banco (IntegracaoLogin.AtualizarReflexaoConnectionString)
+    Public connectionAdoNet As String
 
     Public Sub Conexao_Mivorio_Tributario(ByVal Conexao As String)
         Try

@@ -14,6 +14,8 @@ Friend Module Consulta_Parametros
         For Each Valor As Object In Valores
             If TypeOf Valor Is Date Then
                 Comando.Parameters.Append(Comando.CreateParameter("", DataTypeEnum.adDBTimeStamp, ParameterDirectionEnum.adParamInput, 0, Valor))
+            ElseIf TypeOf Valor Is Double OrElse TypeOf Valor Is Decimal OrElse TypeOf Valor Is Single Then
+                Comando.Parameters.Append(Comando.CreateParameter("", DataTypeEnum.adDouble, ParameterDirectionEnum.adParamInput, 0, CDbl(Valor)))
             ElseIf TypeOf Valor Is String Then
                 Comando.Parameters.Append(Comando.CreateParameter("", DataTypeEnum.adVarWChar, ParameterDirectionEnum.adParamInput, Math.Max(1, CStr(Valor).Length), Valor))
             Else

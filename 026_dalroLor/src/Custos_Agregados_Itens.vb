@@ -35,9 +35,9 @@ Public MustInherit Class Custos_Agregados_Itens
         Me.KeyPreview = True
         dgv_Itens = Grade(Me, "dgv_Itens")
         Dim Campos = Painel_Campos(Me, 150)
-        Linha(Campos, "Registro / Item", lbl_Origem, lbl_ID)
-        Linha(Campos, Rotulo_Escolhido, txt_Codigo, lbl_Descricao)
-        Linha(Campos, "% Custo / Vl. Custo", txt_PrCusto, txt_VlCusto)
+        Linha_Tela(Campos, "Registro / Item", lbl_Origem, lbl_ID)
+        Linha_Tela(Campos, Rotulo_Escolhido, txt_Codigo, lbl_Descricao)
+        Linha_Tela(Campos, "% Custo / Vl. Custo", txt_PrCusto, txt_VlCusto)
         Barra_Botoes(Me, btn_Novo, btn_Salvar, btn_Excluir, New ToolStripSeparator, btn_Sair)
     End Sub
 

@@ -404,7 +404,7 @@ Public Class DeclaracaoImportacaoSelecaoDuimpView
             .ValorTotal = itemRetorno.CondicaoVenda.ValorBrl.Replace(".", ",")
             ' The unit value is derived from the total and the quantity and rounded to 7 decimal
             ' places, e.g. total 1000,00 over quantity 3 gives 333,3333333.
-            .ValorUnitario = RegrasCalculo.ArredondamentoAbnt2(.ValorTotal / .Quantidade, 7)
+            .ValorUnitario = RegrasCalculo.ArredondamentoAbnt(.ValorTotal / .Quantidade, 7)
             .PesoBruto = itemRetorno.Mercadoria.PesoLiquido.Replace(".", ",")
             .PesoLiquido = itemRetorno.Mercadoria.PesoLiquido.Replace(".", ",")
             .Frete = itemRetorno.CondicaoVenda.Frete.ValorBRL.Replace(".", ",")

@@ -267,7 +267,7 @@ Partial Public Class frm_Principal
                     ' For example, "000457" gives "457", and a result shorter than three
                     ' characters is kept whole. A NULL in either column makes CStr throw, which
                     ' the Catch reports.
-                    Revenda = Right(Chave.clsCrypto(CStr(.Fields("CD_REVENDA_MIVORIO").Value), False), 3)
+                    Revenda = Strings.Right(Chave.clsCrypto(CStr(.Fields("CD_REVENDA_MIVORIO").Value), False), 3)
                     Nome_Revenda = CStr(.Fields("DS_REVENDA").Value)
                 End If
 

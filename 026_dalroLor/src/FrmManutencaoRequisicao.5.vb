@@ -133,7 +133,7 @@ Partial Public Class FrmManutencaoRequisicao
             ' cost-average flag are set.
             If atualizaFichaTecnica Then
                 If calculaCustoMedio Then
-                    Atualiza_Ficha_Tecnica(CodigoTipoNotaFiscal.Requisicao, codigoRequisicao, "", "")
+                    Atualiza_Ficha_Tecnica(6, codigoRequisicao, "", "") ' 6: requisition, as frm_Requisicao passes it
                 End If
             End If
 

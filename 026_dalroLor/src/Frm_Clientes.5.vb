@@ -151,7 +151,7 @@ Partial Public Class frm_Clientes
             ' whatever row TbClientes is positioned on, so that row must be the entity shown on
             ' screen.
             With TbClientes
-                If .State = ConnectStateEnum.adStateClosed Then
+                If .State = ObjectStateEnum.adStateClosed Then
                     Mensagem = "SELECT * FROM DBO.TBL_ENTIDADES WHERE (CD_ENTIDADE = 0)"
                     .Open(Mensagem, , CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockPessimistic)
                     Mensagem = String.Empty

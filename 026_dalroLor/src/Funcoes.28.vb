@@ -22,7 +22,7 @@ Partial Public Module Funcoes
     ''' Fills street, district, city/state and city code from the CEP. Ds_UF is set only when a
     ''' service answers, and X_Estrangeira only when the city is found in the database.
     ''' </summary>
-    Public Sub Get_CEP(ByVal txt_CEP As TextBox, ByVal txt_Cidade As TextBox, ByVal lbl_Cidade As Label, ByVal txt_Bairro As TextBox, ByVal txt_Endereco As TextBox, ByRef Ds_UF As String, ByRef X_Estrangeira As Boolean, ByVal X_Obrigatorio As Boolean)
+    Public Sub Get_CEP(ByVal txt_CEP As TextBox, ByVal txt_Cidade As TextBox, ByVal lbl_Cidade As Label, ByVal txt_Bairro As TextBox, ByVal txt_Endereco As TextBox, ByRef Ds_UF As String, Optional ByRef X_Estrangeira As Boolean = False, Optional ByVal X_Obrigatorio As Boolean = False)
         Try
             ' A blank CEP skips the lookup and the reformatting. The CEP and city errors are set
             ' when the CEP is required and cleared when it is not.

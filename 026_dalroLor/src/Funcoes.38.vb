@@ -35,6 +35,7 @@ Imports Mivorio.Empresarial.Integracao.DDA
 Imports nMivorio.Feed.ObjetosNegocio
 Imports nMivorio.Feed.Repositorio.Conversor
 Imports Mivorio.Empresarial.DBO.Entities.Documentos
+Imports Orcamento = Mivorio.Empresarial.Entities.Faturamento.Orcamento.Orcamento
 
 Partial Public Module Funcoes
 

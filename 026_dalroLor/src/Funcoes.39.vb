@@ -123,17 +123,17 @@ Partial Public Module Funcoes
         End Try
     End Function
 
-    Public Function Contains(Value As Long, ListValue As Long()) As Boolean
+    Public Function Contains(Value As Long, ParamArray ListValue As Long()) As Boolean
         Return ContainsValue(Of Long)(Value, ListValue)
     End Function
 
-    Public Function Contains(Value As String, ListValue As Long()) As Boolean
+    Public Function Contains(Value As String, ParamArray ListValue As Long()) As Boolean
         ' Text that is not a number becomes -999, so it matches only a list that contains -999.
         Dim Value2 As Long = ToLong(Value, -999)
         Return ContainsValue(Of Long)(Value2, ListValue)
     End Function
 
-    Public Function Contains(Value As String, ListValue As String()) As Boolean
+    Public Function Contains(Value As String, ParamArray ListValue As String()) As Boolean
         Return ContainsValue(Of String)(Value, ListValue)
     End Function
 

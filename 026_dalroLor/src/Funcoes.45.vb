@@ -194,7 +194,7 @@ Partial Public Module Funcoes
 
     Public Sub ObterPermissoesUsuario(nomeFormulario As String)
         Try
-            PermissoesUsuario = New Mivorio.Empresarial.Servico.PermissaoUsuario().BuscarPermissaoAcessoUsuario(Codigo_Usuario, Codigo_Empresa, Codigo_Filial, nomeFormulario)
+            PermissoesUsuario = New Mivorio.Empresarial.Servico.Usuario().BuscarPermissaoAcessoUsuario(Codigo_Usuario, Codigo_Empresa, Codigo_Filial, nomeFormulario)
 
             If PermissoesUsuario Is Nothing Then
                 PermissoesUsuario = New Mivorio.Empresarial.Dominio.ObjetosDeValor.PermissaoUsuario()

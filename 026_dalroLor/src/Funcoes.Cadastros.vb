@@ -77,7 +77,7 @@ Partial Public Module Funcoes
     ''' diferente de Cd_ID) e a configuração não permite item repetido: X_Permitir_Item_Duplicado_Entrada
     ''' nas entradas (X_Entrada), X_Permitir_Item_Duplicado nas demais telas.
     ''' </summary>
-    Public Sub Verifica_Permite_Item_Duplicado(ByVal Cd_ID As String, ByVal Campo As Control, ByVal Coluna As String, ByVal Grade As DataGridView, ByVal X_Entrada As Boolean)
+    Public Sub Verifica_Permite_Item_Duplicado(ByVal Cd_ID As String, ByVal Campo As Control, ByVal Coluna As String, ByVal Grade As DataGridView, Optional ByVal X_Entrada As Boolean = False)
         Try
             If If(X_Entrada, X_Permitir_Item_Duplicado_Entrada, X_Permitir_Item_Duplicado) Then Exit Sub
             If Trim(Campo.Text) = "" Then Exit Sub

@@ -11,7 +11,7 @@ Partial Public Module Funcoes
                                        ByVal Formulario As String,
                                        ByVal Chave As String,
                                        ByVal Tabela As String,
-                                       ByVal Filtro As String,
+                                       Optional ByVal Filtro As String = "",
                                        Optional ByVal Ds_Calculo As String = "",
                                        Optional ByVal Ordem As String = "") As String
         Try

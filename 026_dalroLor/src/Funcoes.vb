@@ -64,7 +64,7 @@ Partial Public Module Funcoes
     Private _classificacaoTributariaServico = New ClassificacaoTributariaServico(contexto:=_contexto)
     Private _contabilidadeRepositorio = New ContabilidadeRepositorio(RepositorioBaseEmpresarial.ObterInstancia)
     Private _itemLancamentoServico = New ItemLancamentoServico(RepositorioBaseEmpresarial.ObterInstancia)
-    Private _reformaTributariaServico = New ReformaTributariaServico(repositorioBase:=RepositorioBaseEmpresarial.ObterInstancia, contexto:=_contexto)
+    Private _reformaTributariaServico = New ReformaTributariaServico(repositorio:=RepositorioBaseEmpresarial.ObterInstancia, contexto:=_contexto)
     Private _usuarioRepositorio = New UsuarioRepositorio(RepositorioBaseEmpresarial.ObterInstancia)
     Private _integracaoSigaServico = IoC.Kernel.Get(Of IIntegracaoSigaServico)()
 

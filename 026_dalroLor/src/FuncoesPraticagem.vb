@@ -227,7 +227,7 @@ Public Module FuncoesPraticagem
         ElseIf campoDestino.Name = "DS_SENHA" Then
             Dim servicoCriptografia As New CriptografiaServico
 
-            campoDestino.Text = servicoCriptografia.DescriptografarTexto(campoOrigem.Value)
+            campoDestino.Text = servicoCriptografia.Decifra(campoOrigem.Value)
             Exit Sub
         End If
 
@@ -267,7 +267,7 @@ Public Module FuncoesPraticagem
         If (campoDestino.Name = "DS_SENHA") Then
             Dim servicoCriptografia As New CriptografiaServico
 
-            campoDestino.Value = servicoCriptografia.CriptografarTexto(campoOrigem.Text)
+            campoDestino.Value = servicoCriptografia.Cifra(campoOrigem.Text)
 
             Exit Sub
         End If

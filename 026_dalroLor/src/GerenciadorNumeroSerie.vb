@@ -46,12 +46,14 @@ Public Class GerenciadorNumeroSerie
     End Sub
 
     ''' <summary>
-    ''' The note code reaches the form only through Variaveis.Codigo_Pesquisado, so it must be
-    ''' set before the form opens.
+    ''' The selection screen lists the serial numbers still available for the return and records
+    ''' the ones the user ticks. Variaveis.Codigo_Pesquisado keeps the note code, as before.
     ''' </summary>
     Private Sub ControlarNumeroSerieDevolucaoParcial()
         Variaveis.Codigo_Pesquisado = _codigoLancamento
-        Procedures.Centra_Pesquisa_Sem_Maximizar(My.Forms.frm_Outras_Notas_Gerenciador_Numero_Serie)
+        Using tela As New frm_Outras_Notas_Gerenciador_Numero_Serie(_codigoLancamento, SqlNumerosSerieDisponiveis())
+            Procedures.Centra_Pesquisa_Sem_Maximizar(tela)
+        End Using
     End Sub
 
     ''' <summary>
@@ -65,11 +67,29 @@ Public Class GerenciadorNumeroSerie
         Dim strSQL As New Text.StringBuilder
 
         ' INSERT ... SELECT matches columns by position, so this column order must match every
-        ' SELECT below.
+        ' SELECT of SqlNumerosSerieDisponiveis.
         strSQL.Append("INSERT INTO TBL_NOTAS_EMITIDAS_ITENS_NUMEROS_SERIE ( ")
         strSQL.Append("           CD_NOTA, CD_ITEM, CD_ITEM_NF, CD_USUARIO, CD_USUARIOAT, CD_MATERIAL, DS_MATERIAL, ")
         strSQL.Append("           DS_UNIDADE, DS_NR_SERIE, DS_OBS, DT_CADASTRO, DT_ATUALIZACAO, NR_QUANTIDADE ")
         strSQL.Append("       ) ")
+        strSQL.Append(SqlNumerosSerieDisponiveis())
+
+        Try
+            ' A failure is reported through Trata_Erros and not rethrown.
+            ' ControlarNumerosSerie then still goes on to update the items.
+            ConexaoBd.CnBanco.Execute(strSQL.ToString(), System.Reflection.Missing.Value)
+        Catch Excecao As Exception
+            Call Procedures.Trata_Erros($"{Excecao.Message}{Chr(13) & Chr(10)}Natureza do Evento: {System.Reflection.MethodBase.GetCurrentMethod().Name}", "GerenciadorNumeroSerie", Nothing)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The serial numbers of the return's origin items not yet on a finalized return of the same
+    ''' origin document, one row per serial, in the column order of
+    ''' TBL_NOTAS_EMITIDAS_ITENS_NUMEROS_SERIE (CD_NOTA ... NR_QUANTIDADE).
+    ''' </summary>
+    Private Function SqlNumerosSerieDisponiveis() As String
+        Dim strSQL As New Text.StringBuilder
 
         If _tipoDevolucao = TipoDevolucao.DEVOLUCAO_PARCIAL_VENDA OrElse _tipoDevolucao = TipoDevolucao.DEVOLUCAO_TOTAL_VENDA OrElse _tipoDevolucao = TipoDevolucao.DEVOLUCAO_PARCIAL_VENDA_OUTRAS_NOTAS OrElse _tipoDevolucao = TipoDevolucao.DEVOLUCAO_TOTAL_VENDA_OUTRAS_NOTAS Then
             strSQL.Append("SELECT DISTINCT DOCUMENTOS_IMPORTADOS.CD_NOTA, ")
@@ -78,8 +98,8 @@ Public Class GerenciadorNumeroSerie
             strSQL.Append("       NUMEROS_SERIE.CD_ITEM,")
             strSQL.Append("       NUMEROS_SERIE.CD_ITEM_NF, ")
             ' The current user is written into both CD_USUARIO and CD_USUARIOAT.
-            strSQL.Append($"      {Variaveis.Codigo_Usuario}, ")
-            strSQL.Append($"      {Variaveis.Codigo_Usuario}, ")
+            strSQL.Append($"      {Variaveis.Codigo_Usuario} AS CD_USUARIO, ")
+            strSQL.Append($"      {Variaveis.Codigo_Usuario} AS CD_USUARIOAT, ")
             strSQL.Append("       NOTAS_EMITIDAS_ITENS.CD_MATERIAL, ")
             strSQL.Append("       NOTAS_EMITIDAS_ITENS.DS_MATERIAL, ")
             strSQL.Append("       NOTAS_EMITIDAS_ITENS.DS_UNIDADE, ")
@@ -133,8 +153,8 @@ Public Class GerenciadorNumeroSerie
             strSQL.Append("               ORDER BY NOTAS_EMITIDAS_ITENS.CD_ITEM ")
             strSQL.Append("       ) AS CD_ITEM, ")
             strSQL.Append("       NOTAS_EMITIDAS_ITENS.CD_ITEM AS CD_ITEM_NF, ")
-            strSQL.Append($"      {Variaveis.Codigo_Usuario}, ")
-            strSQL.Append($"      {Variaveis.Codigo_Usuario}, ")
+            strSQL.Append($"      {Variaveis.Codigo_Usuario} AS CD_USUARIO, ")
+            strSQL.Append($"      {Variaveis.Codigo_Usuario} AS CD_USUARIOAT, ")
             strSQL.Append("       NOTAS_EMITIDAS_ITENS.CD_MATERIAL, ")
             strSQL.Append("       NOTAS_EMITIDAS_ITENS.DS_MATERIAL, ")
             strSQL.Append("       NOTAS_EMITIDAS_ITENS.DS_UNIDADE, ")
@@ -175,8 +195,8 @@ Public Class GerenciadorNumeroSerie
             strSQL.Append("               ORDER BY NOTAS_EMITIDAS_ITENS.CD_ITEM ")
             strSQL.Append("       ) AS CD_ITEM, ")
             strSQL.Append("       NOTAS_EMITIDAS_ITENS.CD_ITEM AS CD_ITEM_NF, ")
-            strSQL.Append($"      {Variaveis.Codigo_Usuario}, ")
-            strSQL.Append($"      {Variaveis.Codigo_Usuario}, ")
+            strSQL.Append($"      {Variaveis.Codigo_Usuario} AS CD_USUARIO, ")
+            strSQL.Append($"      {Variaveis.Codigo_Usuario} AS CD_USUARIOAT, ")
             strSQL.Append("       NOTAS_EMITIDAS_ITENS.CD_MATERIAL, ")
             strSQL.Append("       NOTAS_EMITIDAS_ITENS.DS_MATERIAL, ")
             strSQL.Append("       NOTAS_EMITIDAS_ITENS.DS_UNIDADE, ")
@@ -212,14 +232,8 @@ Public Class GerenciadorNumeroSerie
             strSQL.Append("       ) ")
         End If
 
-        Try
-            ' A failure is reported through Trata_Erros and not rethrown.
-            ' ControlarNumerosSerie then still goes on to update the items.
-            ConexaoBd.CnBanco.Execute(strSQL.ToString(), System.Reflection.Missing.Value)
-        Catch Excecao As Exception
-            Call Procedures.Trata_Erros($"{Excecao.Message}{Chr(13) & Chr(10)}Natureza do Evento: {System.Reflection.MethodBase.GetCurrentMethod().Name}", "GerenciadorNumeroSerie", Nothing)
-        End Try
-    End Sub
+        Return strSQL.ToString()
+    End Function
 
     ''' <summary>
     ''' Works out whether this return has serial numbers to hand back, and whether all or only

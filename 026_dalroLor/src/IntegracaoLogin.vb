@@ -273,10 +273,9 @@ Public Class IntegracaoLogin
     End Sub
 
     Private Sub InstanciarRepositorio()
-        ' Three repositories share the instance from RepositorioBaseEmpresarial.ObterInstancia.
-        ' FilialRepositorio is built without it.
+        ' The four repositories share the instance from RepositorioBaseEmpresarial.ObterInstancia.
         _configuracoesRepositorio = New Repositorio.ConfiguracoesBanco.ConfiguracaoBancoRepositorio(RepositorioBaseEmpresarial.ObterInstancia)
-        _filialRepositorio = New Repositorio.FilialRepositorio.FilialRepositorio()
+        _filialRepositorio = New Repositorio.FilialRepositorio.FilialRepositorio(RepositorioBaseEmpresarial.ObterInstancia)
         _padroesRepositorio = New Repositorio.Padroes.PadroesRepositorio(RepositorioBaseEmpresarial.ObterInstancia)
         _usuarioRepositorio = New Repositorio.Usuarios.UsuarioRepositorio(RepositorioBaseEmpresarial.ObterInstancia)
     End Sub

@@ -16,9 +16,9 @@ Partial Public Class Mivorio_Tributario
 
             ' CreateDirectory also succeeds when the folder already exists, so this check only
             ' avoids the call.
-            If Not IO.Directory.Exists(My.Application.Info.DirectoryPath & "\Resources\" & Emp_Codigo) Then
+            If Not IO.Directory.Exists(My.Application.Info.DirectoryPath & "\Resources\" & Codigo_Empresa_Mivorio_Tributario) Then
 
-                IO.Directory.CreateDirectory(My.Application.Info.DirectoryPath & "\Resources\" & Emp_Codigo)
+                IO.Directory.CreateDirectory(My.Application.Info.DirectoryPath & "\Resources\" & Codigo_Empresa_Mivorio_Tributario)
 
             End If
 

@@ -38,7 +38,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
         End If
 
         ed_Status.Text = If(statusLancamento, "")
-        lbl_Status.Text = If(statusLancamento?.GetDescription(), "")
+        lbl_Status.Text = If(statusLancamento?.BuscarDescricaoEnumerador(), "")
     End Sub
 
 

@@ -31,7 +31,7 @@ Public MustInherit Class Pesquisa_Lista
         Me.KeyPreview = True
         dgv_Pesquisa = Grade(Me, "dgv_Pesquisa")
         Dim Campos = Painel_Campos(Me, 40)
-        Linha(Campos, "Descrição", txt_Texto)
+        Linha_Tela(Campos, "Descrição", txt_Texto)
         Barra_Botoes(Me, btn_Pesquisar, btn_Selecionar, New ToolStripSeparator, btn_Sair)
     End Sub
 

@@ -276,7 +276,7 @@ Partial Public Module Procedures
     ''' <summary>
     ''' Builds a temporary Form only to carry the name and title that Get_Permissao_Usuario uses.
     ''' </summary>
-    Public Function ValidarPermissoesAcessoUsuario(ByVal nomeFormulario As String, ByVal tituloFormulario As String, ByVal codigoModulo As Integer) As Boolean
+    Public Function ValidarPermissoesAcessoUsuario(ByVal nomeFormulario As String, ByVal tituloFormulario As String, Optional ByVal codigoModulo As Integer = 0) As Boolean
 
         Dim TbPermissoes As New ADODB.Recordset
 

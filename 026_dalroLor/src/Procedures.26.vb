@@ -394,7 +394,7 @@ Partial Public Module Procedures
         End Try
     End Sub
 
-    Public Sub Informacao_Tabelas(ByVal Formulario As Form, ByVal Tabela As String, Optional ByVal View As String = "")
+    Public Sub Informacao_Tabelas(ByVal Formulario As Form, Optional ByVal Tabela As String = "", Optional ByVal View As String = "")
         Try
             ' Only frm_Cidades replaces the table and view passed in; other forms keep the
             ' arguments. The values are copied to Ds_Tabela and Ds_View before the message, so the
@@ -414,7 +414,8 @@ Partial Public Module Procedures
                    "Módulo: " & Space(6) & Formulario.Text & vbNewLine &
                    "Programa: " & Space(3) & Formulario.Name & vbNewLine &
                    IIf(String.IsNullOrEmpty(Tabela), "", "Tabela: " & Space(8) & Tabela & vbNewLine) &
-                   IIf(String.IsNullOrEmpty(View), "", "View: " & Space(11) & View & vbNewLine), MsgBoxStyle.Information, My.Application.Info.Title)
+                   IIf(String.IsNullOrEmpty(View), "", "View: " & Space(11) & View & vbNewLine) &
+                   IIf(Get_Informacoes_Extras(Formulario) = "", "", "Origem Dados: " & Get_Informacoes_Extras(Formulario) & vbNewLine), MsgBoxStyle.Information, My.Application.Info.Title)
 
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine &

@@ -28,7 +28,7 @@ Partial Public Module Procedures
         MsgBox("A T E N Ç Ã O ! ! !" & vbNewLine & vbNewLine &
                "ESTE DOCUMENTO JÁ ESTÁ FATURADO COM A CHAVE DE ACESSO NÚMERO:" & vbNewLine &
                numeroChaveAcesso & vbNewLine &
-               "COM STATUS NA SEFAZ: " & $"{statusNfeRetorno} - {statusNfeRetorno.GetDescription}" & vbNewLine & vbNewLine &
+               "COM STATUS NA SEFAZ: " & $"{statusNfeRetorno} - {statusNfeRetorno.BuscarDescricaoEnumerador}" & vbNewLine & vbNewLine &
                "O PROCESSO NÃO PODERÁ CONTINUAR" & vbNewLine & vbNewLine &
                "INFORME O ADMINISTRADOR DO SISTEMA!",
                MsgBoxStyle.Critical +

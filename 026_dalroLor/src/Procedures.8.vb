@@ -14,7 +14,7 @@ Partial Public Module Procedures
             ' passed.
             If IsNumeric(Cod_Grupo_Usuario) Then
 
-                If Lista_Pesquisa_Configurada_Grupo_Usuario.Where(Function(x) x.LP_Nome_Formulario = Formulario_Abrir.Name).Count > 0 Then
+                If Lista_Pesquisa_Configurada_Grupo_Usuario.Where(Function(x) x.Formulario = Formulario_Abrir.Name).Count > 0 Then
                     X_Configurar_Grupo = True
                 End If
             End If

@@ -22,7 +22,7 @@ Public MustInherit Class Relatorio_Periodo
         Me.ClientSize = New Size(640, 240)
         Me.KeyPreview = True
         pnl_Filtros = Painel_Campos(Me)
-        Linha(pnl_Filtros, "Período", txt_DtInicial, txt_DtFinal)
+        Linha_Tela(pnl_Filtros, "Período", txt_DtInicial, txt_DtFinal)
         Barra_Botoes(Me, btn_Executar, New ToolStripSeparator, btn_Sair)
         txt_DtInicial.Value = New Date(Date.Today.Year, Date.Today.Month, 1)
         txt_DtFinal.Value = Date.Today
@@ -62,7 +62,7 @@ Public Class frmRelatorioEstoqueLotesSuspensaoTributos
 
     Public Sub New()
         MyBase.New("Relatório de Estoque de Lotes com Suspensão de Tributos", "rel_Estoque_Lotes_Suspensao_Tributos.lay")
-        Linha(pnl_Filtros, "Marca", txtMarca, btnMarca, lblMarca)
+        Linha_Tela(pnl_Filtros, "Marca", txtMarca, btnMarca, lblMarca)
     End Sub
 
     Protected Overrides Function Formula() As String

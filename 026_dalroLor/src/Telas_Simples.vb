@@ -35,7 +35,7 @@ Friend Module Telas_Simples
     End Function
 
     ''' <summary>Adds a row: the caption, then the controls side by side.</summary>
-    Friend Sub Linha(ByVal Painel As TableLayoutPanel, ByVal Rotulo As String, ParamArray Controles() As Control)
+    Friend Sub Linha_Tela(ByVal Painel As TableLayoutPanel, ByVal Rotulo As String, ParamArray Controles() As Control)
         Dim Fluxo As New FlowLayoutPanel With {.AutoSize = True, .WrapContents = False, .Margin = New Padding(0)}
         Fluxo.Controls.AddRange(Controles)
         Painel.RowStyles.Add(New RowStyle(SizeType.AutoSize))

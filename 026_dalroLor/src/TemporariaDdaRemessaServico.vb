@@ -5,7 +5,7 @@ Imports Mivorio
 Imports AutoMapper
 Imports Mivorio.Empresarial.DBO
 
-Public Module TemporariaDdaRemessaServico
+Partial Public Module TemporariaDdaRemessaServico
 
     ''' <summary>
     ''' Returns one staged remittance record for each grid row whose X_GEROU_DDA cell is ticked, in

@@ -29,6 +29,10 @@ Public Module Variaveis
     Public ListaCodigosProdutoPesquisado As String
     Public loteIndisponivel As String = ""
     Public SalvouConfiguracaoColunasGrid As Boolean
+    '** Grade cujas colunas a tela de configuração de colunas edita (ConfigurarColunasGrid)
+    Public NomeGridConfigurarColunas As String
+    '** Item do endereço de entrega escolhido em frm_PesqEntidades_Endereco_Entrega (vazio: nenhum)
+    Public ItemEnderecoEntrega As String = ""
     Public SelecionouRegistroPesquisa As Boolean
     Public Tela_Cliente As String
     Public txt_DescCampo As String
@@ -65,6 +69,12 @@ Public Module Variaveis
     Public CodigoVendedorInternoConfigUsuario As Int64
     Public CodTkWs As String = "YOUR_WEBSERVICE_TOKEN"
     Public DescricaoLoginConectar As String
+    '** Login do usuário que pediu a autorização de crédito por senha (vazio: o usuário logado)
+    Public DescricaoLoginSolicitacaoSenha As String = ""
+    '** O usuário aceitou o aviso da reforma tributária (TBL_USUARIOS)
+    Public AceitarAvisoReformaTributaria As Boolean
+    '** Hora da última conexão ao banco (login)
+    Public Hr_Ultima_Conexao As Date
     Public Ds_Database_Log As String
     Public Ds_DatabaseName_Relatorio As String
     Public Ds_Empresa_Logada As String
@@ -78,6 +88,8 @@ Public Module Variaveis
     Public Local_Servidor As String
     Public Nr_Dias_Logar_Sistema As Integer
     Public PermissoesUsuario As Mivorio.Empresarial.Dominio.ObjetosDeValor.PermissaoUsuario
+    '** Configuração da filial logada (Funcoes.ObterConfiguracoesFilial): casas decimais e validações de licença das entidades
+    Public ConfiguracaoFilial As Mivorio.Empresarial.Dominio.ObjetosDeValor.ConfiguracaoFilial
     '** Identifica os arquivos temporários (DANFE, boletos em PDF) desta sessão do programa.
     Public Sessao_ID As String = Guid.NewGuid().ToString("N")
     Public SenhaUsuario As String
@@ -176,7 +188,11 @@ Public Module Variaveis
     Public X_Novo_Registro_Item As Boolean
     Public X_PAF_ECF As Boolean
     Public X_PDV As Boolean
+    '** Zero como Long, para os contadores e o modo de abertura dos recordsets
+    Public Const ZERO_LONG As Long = 0
     Public X_PdvStandalone_Licenca As String
+    '** Quantidade de caixas PDV standalone que a licença permite (lida na seleção da empresa)
+    Public QtdCaixasStandalone_Licenca As String
     Public X_Pedido_WEB As String
     Public X_Permissoes_Usuario_por_Filial As Boolean
     Public X_Permite_Alterar_Veiculos_Novos As Boolean

@@ -213,7 +213,7 @@ Partial Public Class frmAcertoFinanceiro
     ''' </summary>
     Private Sub AdicionarTitulos()
         If (IsGravado()) Then
-            ChamarFormularioPesquisaChequeTitulos(If(operacaoAtual = TipoOperacao.Pagamento, TipoMovimentacao.TituloPagar, TipoMovimentacao.TituloReceber), operacaoAtual)
+            ChamarFormularioPesquisaChequeTitulos(If(operacaoAtual = TipoOperacao.Pagamento, TipoMovimentacao.TitulosPagar, TipoMovimentacao.TitulosReceber), operacaoAtual)
             ' The search dialog is modal, so the grid and totals are reloaded only after it has
             ' closed and whatever it changed is in place.
             Loading_Inicia(False)

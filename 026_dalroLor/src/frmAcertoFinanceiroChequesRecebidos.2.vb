@@ -104,7 +104,7 @@ Partial Public Class frmAcertoFinanceiroChequesRecebidos
         If Variaveis.SelecionouRegistroPesquisa = True Then
             txtOperacao.Text = Codigo_Pesquisado
 
-            Call VerificarOperacaoInformada(txtOperacao, lblOperacao, TipoMovimentacao.ChequeRecebidos, True)
+            Call AcertoFinanceiro.Biblioteca.VerificarOperacaoInformada(txtOperacao, lblOperacao, TipoMovimentacao.ChequeRecebidos, True)
 
             CarregarDadosContaOperacao(txtOperacao.Text)
 
@@ -144,7 +144,7 @@ Partial Public Class frmAcertoFinanceiroChequesRecebidos
 
     Private Sub txtOperacao_Validating(sender As Object, e As CancelEventArgs) Handles txtOperacao.Validating
         ' The check runs before the account data is loaded, as in the search button handler.
-        Call VerificarOperacaoInformada(txtOperacao, lblOperacao, TipoMovimentacao.ChequeRecebidos, True)
+        Call AcertoFinanceiro.Biblioteca.VerificarOperacaoInformada(txtOperacao, lblOperacao, TipoMovimentacao.ChequeRecebidos, True)
 
         CarregarDadosContaOperacao(txtOperacao.Text)
 

@@ -362,11 +362,11 @@ Public Class frmGuiaTrafego
 
     Private Sub frmGuiaTrafego_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
         Try
-            If e.KeyCode = Cd_InfoTab And e.Shift = Nao Then ' F9 - Tabelas Auxiliares
+            If e.KeyCode = Cd_InfoTab And e.Shift = False Then ' F9 - Tabelas Auxiliares
                 e.Handled = False : Informacao_Tabelas(Me, "", "") : Exit Sub
             End If
 
-            If e.KeyCode = Cd_Sair And e.Shift = Nao Then
+            If e.KeyCode = Cd_Sair And e.Shift = False Then
                 e.Handled = False : Me.Close() : Exit Sub
             End If
         Catch ex As Exception

@@ -35,10 +35,10 @@ Public Class frmOrcamentosGerarContratos
         Me.KeyPreview = True
         dgvServicos = Grade(Me, "dgvServicos")
         Dim Painel = Painel_Campos(Me, 200)
-        Linha(Painel, "Orçamento", lblOrcamento)
-        Linha(Painel, "Índice", txtIndice, btnIndice, lblIndice)
-        Linha(Painel, "Início / Fim", txtDataInicio, txtDataFim)
-        Linha(Painel, "Observações", txtObs)
+        Linha_Tela(Painel, "Orçamento", lblOrcamento)
+        Linha_Tela(Painel, "Índice", txtIndice, btnIndice, lblIndice)
+        Linha_Tela(Painel, "Início / Fim", txtDataInicio, txtDataFim)
+        Linha_Tela(Painel, "Observações", txtObs)
         Barra_Botoes(Me, btnGerar, New ToolStripSeparator, btnSair)
     End Sub
 

@@ -263,7 +263,7 @@ Public Class frmPesquisaPadraoPraticagem
                End If
 
                'Carrega as opções do Combo
-               For Each linha In Me.configuracoesPesquisa.GetComboBoxPesquisa().Items
+               For Each linha As Object In Me.configuracoesPesquisa.GetComboBoxPesquisa().Items
                     Me.cmb_Campos.Items.Add(linha)
                Next
 

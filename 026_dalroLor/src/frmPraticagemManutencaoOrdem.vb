@@ -29,7 +29,7 @@ Public Class frmPraticagemManutencaoOrdem
         Campo("Hora de Início", "HR_INICIO", txtHoraInicio)
         Campo("Fim", "DT_FIM", txtDataFim)
         Campo("Instruções", "DS_INSTRUCOES", txtInstrucoes)
-        Linha(pnl_Campos, "Status", lblStatus)
+        Linha_Tela(pnl_Campos, "Status", lblStatus)
         pnl_Campos.Dock = DockStyle.Top
         pnl_Campos.Height = 300
         dgvServicos = Grade(Me, "dgvServicos")

@@ -137,7 +137,7 @@ Public Class frmRelatorioEstoqueCdo
         Dim dadosEstoqueCdo = New RelatorioEstoqueCdoServico(RepositorioBaseEmpresarial.ObterInstancia, txtAno.Text, cbxMes.SelectedIndex + 1, RetornarListaCodigos(txtProduto), RetornarListaCodigos(txtSubGrupo)).Calcular(RetornarSaldoAnterior())
         Dim relatorio = CriarRelatorio(dadosEstoqueCdo)
 
-        ExibirRelatorio(relatorio, "Relatório Estoques do Período - CDO")
+        UtilitariosRelatorio.ExibirRelatorio(relatorio, "Relatório Estoques do Período - CDO")
     End Sub
 
     ''' <summary>

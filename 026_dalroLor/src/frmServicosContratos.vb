@@ -30,10 +30,10 @@ Public Class frmServicosContratos
         Me.KeyPreview = True
         dgv_Servicos = Grade(Me, "dgv_Servicos")
         Dim Campos = Painel_Campos(Me, 180)
-        Linha(Campos, "Contrato / Registro", lbl_Contrato, lbl_Cod)
-        Linha(Campos, "Serviço", txt_Servico, lbl_Servico)
-        Linha(Campos, "Quantidade / Valor", txt_Quantidade, txt_VlServico)
-        Linha(Campos, "Observações", txt_Observacoes)
+        Linha_Tela(Campos, "Contrato / Registro", lbl_Contrato, lbl_Cod)
+        Linha_Tela(Campos, "Serviço", txt_Servico, lbl_Servico)
+        Linha_Tela(Campos, "Quantidade / Valor", txt_Quantidade, txt_VlServico)
+        Linha_Tela(Campos, "Observações", txt_Observacoes)
         Barra_Botoes(Me, btn_Novo, btn_Salvar, btn_Excluir, New ToolStripSeparator, btn_Sair)
     End Sub
 

@@ -24,8 +24,8 @@ Public Class frm_Atualiza_Almoxarifado_Item
         Me.ClientSize = New Size(620, 160)
         Me.KeyPreview = True
         Dim Campos = Painel_Campos(Me)
-        Linha(Campos, "Almoxarifado", txt_Almoxarifado, btn_Almoxarifado, lbl_Almoxarifado)
-        Linha(Campos, "Almoxarifado Destino", txt_AlmoxarifadoDestino, btn_AlmoxarifadoDestino, lbl_AlmoxarifadoDestino)
+        Linha_Tela(Campos, "Almoxarifado", txt_Almoxarifado, btn_Almoxarifado, lbl_Almoxarifado)
+        Linha_Tela(Campos, "Almoxarifado Destino", txt_AlmoxarifadoDestino, btn_AlmoxarifadoDestino, lbl_AlmoxarifadoDestino)
         Barra_Botoes(Me, btn_Executar, New ToolStripSeparator, btn_Sair)
     End Sub
 

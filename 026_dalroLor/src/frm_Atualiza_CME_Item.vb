@@ -404,9 +404,9 @@ Public Class frm_Atualiza_CME_Item
             Case "frm_Notas_Faturamento_Itens"
                 ' The customer code is read from the calling form's text box at the moment each
                 ' item is processed.
-                Return _contexto.BuscarTodosRegistros(Of Entidade)(Function(x) x.Codigo = CType(frm_Notas_Faturamento.txt_Cliente.Text, Double)).FirstOrDefault
+                Return _contexto.BuscarTodosRegistros(Of Mivorio.Empresarial.BD.Tabelas.Entidade)(Function(x) x.Codigo = CType(frm_Notas_Faturamento.txt_Cliente.Text, Double)).FirstOrDefault
             Case "frm_Outras_Notas_Itens"
-                Return _contexto.BuscarTodosRegistros(Of Entidade)(Function(x) x.Codigo = CType(frm_Outras_Notas.txt_Entidade.Text, Double)).FirstOrDefault
+                Return _contexto.BuscarTodosRegistros(Of Mivorio.Empresarial.BD.Tabelas.Entidade)(Function(x) x.Codigo = CType(frm_Outras_Notas.txt_Entidade.Text, Double)).FirstOrDefault
             Case Else
                 Return Nothing
         End Select

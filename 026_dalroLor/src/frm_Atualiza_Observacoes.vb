@@ -48,9 +48,9 @@ Public Class frm_Atualiza_Observacoes
         Try
 
             Select Case Asc(e.KeyChar)
-                Case vbKeyReturn
+                Case Keys.Return
                     Call Enter_Tab(Me, e)
-                Case vbKeyEscape
+                Case Keys.Escape
                     Me.Close()
             End Select
 

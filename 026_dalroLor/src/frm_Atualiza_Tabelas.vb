@@ -1080,7 +1080,7 @@ Public Class frm_Atualiza_Tabelas
     End Sub
 
     Private Sub txt_Pesquisa_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Pesquisa.GotFocus
-        Procedures.ComFocus(Me, txt_Pesquisa, Foco_Desmarcado, 1)
+        Procedures.ComFocus(Me, txt_Pesquisa, "Texto para Pesquisa das Tabelas.", 1)
     End Sub
 
     Private Sub txt_Pesquisa_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Pesquisa.KeyPress

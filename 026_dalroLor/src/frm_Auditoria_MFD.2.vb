@@ -349,10 +349,10 @@ Partial Public Class frm_Auditoria_MFD
                     ' Cod_Pdv is reset before each call because it is only written when the
                     ' receipt exists in the system. A value left from the previous receipt would
                     ' otherwise leak into the item checks.
-                    Dim x_Divergencia_Cabecalho As Boolean = X_Divergencia_Cabecalho(Tb_Temp.Fields, Cod_Pdv)
+                    Dim divergenciaCabecalho As Boolean = X_Divergencia_Cabecalho(Tb_Temp.Fields, Cod_Pdv)
 
                     'SE NAO ACHOU DIVERGENCIA DE CABEÇALHO , CONTINUO VERIFICANDO PARA SEGUIR PARA A PROXIMA ETAPA
-                    If Not x_Divergencia_Cabecalho Then
+                    If Not divergenciaCabecalho Then
 
                         'VERIFICO SE NAO EXISTE ALGUM ITEM NO SISTEMA A MAIS QUE NÃO VIU NA TEMPORARIA
                         If Cod_Pdv <> "" AndAlso Not Itens_AMais_No_Sistema(Tb_Temp.Fields("NR_CUPOM").Value, Cod_Pdv) Then

@@ -665,7 +665,7 @@ Partial Public Class frm_Auditoria_MFD
                                                     'se o dia que ele definir não estiver dentro do mes.
                                                     'exemplo: ele escolhe no cadastro do cliente que o melhor dia é o dia 31 (más), meses que não tem esse dia = ao dia 31, mudara para o ultimo dia do mes
 
-                                                    If Day(Dt_Prox_Envio) > CInt(Dia_Vencimento) Then
+                                                    If DateAndTime.Day(Dt_Prox_Envio) > CInt(Dia_Vencimento) Then
                                                         'comparação de data referente ao vencimento vencido do fim de semana
                                                         If Dt_Prox_Envio = Data Then
                                                             Dt_Prox_Envio = Dia_Vencimento_PDV & "/" & CDate(Dt_Prox_Envio.AddMonths(1)).Month & "/" & CDate(Dt_Prox_Envio.AddYears(1)).Year
@@ -782,7 +782,7 @@ Partial Public Class frm_Auditoria_MFD
                                                         'se o dia que ele definir não estiver dentro do mes.
                                                         'exemplo: ele escolhe no cadastro do cliente que o melhor dia é o dia 31 (más), meses que não tem esse dia = ao dia 31, mudara para o ultimo dia do mes
 
-                                                        If Day(Dt_Prox_Envio) > CInt(Dia_Vencimento) Then
+                                                        If DateAndTime.Day(Dt_Prox_Envio) > CInt(Dia_Vencimento) Then
                                                             'comparação de data referente ao vencimento vencido do fim de semana
                                                             If Dt_Prox_Envio = Data Then
                                                                 Dt_Prox_Envio = Dia_Vencimento_PDV & "/" & CDate(Dt_Prox_Envio.AddMonths(1)).Month & "/" & CDate(Dt_Prox_Envio.AddYears(1)).Year
@@ -877,7 +877,7 @@ Partial Public Class frm_Auditoria_MFD
                                                     'se o dia que ele definir não estiver dentro do mes.
                                                     'exemplo: ele escolhe no cadastro do cliente que o melhor dia é o dia 31 (más), meses que não tem esse dia = ao dia 31, mudara para o ultimo dia do mes
 
-                                                    If Day(Dt_Prox_Envio) > CInt(Dia_Vencimento) Then
+                                                    If DateAndTime.Day(Dt_Prox_Envio) > CInt(Dia_Vencimento) Then
                                                         'comparação de data referente ao vencimento vencido do fim de semana
                                                         If Dt_Prox_Envio = Data Then
                                                             Dt_Prox_Envio = Dia_Vencimento_PDV & "/" & CDate(Dt_Prox_Envio.AddMonths(1)).Month & "/" & CDate(Dt_Prox_Envio.AddYears(1)).Year
@@ -968,7 +968,7 @@ Partial Public Class frm_Auditoria_MFD
                                                     'se o dia que ele definir não estiver dentro do mes.
                                                     'exemplo: ele escolhe no cadastro do cliente que o melhor dia é o dia 31 (más), meses que não tem esse dia = ao dia 31, mudara para o ultimo dia do mes
 
-                                                    If Day(Dt_Prox_Envio) > CInt(Dia_Vencimento) Then
+                                                    If DateAndTime.Day(Dt_Prox_Envio) > CInt(Dia_Vencimento) Then
                                                         'comparação de data referente ao vencimento vencido do fim de semana
                                                         If Dt_Prox_Envio = Data Then
                                                             Dt_Prox_Envio = Dia_Vencimento_PDV & "/" & CDate(Dt_Prox_Envio.AddMonths(1)).Month & "/" & CDate(Dt_Prox_Envio.AddYears(1)).Year
@@ -1056,7 +1056,7 @@ Partial Public Class frm_Auditoria_MFD
                                                 'se o dia que ele definir não estiver dentro do mes.
                                                 'exemplo: ele escolhe no cadastro do cliente que o melhor dia é o dia 31 (más), meses que não tem esse dia = ao dia 31, mudara para o ultimo dia do mes
 
-                                                If Day(Dt_Prox_Envio) > CInt(Dia_Vencimento) Then
+                                                If DateAndTime.Day(Dt_Prox_Envio) > CInt(Dia_Vencimento) Then
                                                     'comparação de data referente ao vencimento vencido do fim de semana
                                                     If Dt_Prox_Envio = Data Then
                                                         Dt_Prox_Envio = Dia_Vencimento_PDV & "/" & CDate(Dt_Prox_Envio.AddMonths(1)).Month & "/" & CDate(Dt_Prox_Envio.AddYears(1)).Year
@@ -1140,7 +1140,7 @@ Partial Public Class frm_Auditoria_MFD
                                                 'se o dia que ele definir não estiver dentro do mes.
                                                 'exemplo: ele escolhe no cadastro do cliente que o melhor dia é o dia 31 (más), meses que não tem esse dia = ao dia 31, mudara para o ultimo dia do mes
 
-                                                If Day(Dt_Prox_Envio) > CInt(Dia_Vencimento) Then
+                                                If DateAndTime.Day(Dt_Prox_Envio) > CInt(Dia_Vencimento) Then
                                                     'comparação de data referente ao vencimento vencido do fim de semana
                                                     If Dt_Prox_Envio = Data Then
                                                         Dt_Prox_Envio = Dia_Vencimento_PDV & "/" & CDate(Dt_Prox_Envio.AddMonths(1)).Month & "/" & CDate(Dt_Prox_Envio.AddYears(1)).Year

@@ -31,7 +31,7 @@ Partial Public Class frm_Aviso_Estoque_Minimo
             Application.DoEvents()
 
             ' With zero grid rows the loop body never runs, and the report shows no overall rows.
-            For Linha = 0 To dgv_Pesquisa.RowCount - 1
+            For Linha As Integer = 0 To dgv_Pesquisa.RowCount - 1
 
                 ' The column list and the VALUES list must stay in the same order.
                 ' NR_ESTOQUE_MINIMO comes second among the numbers in both. Text values have
@@ -87,7 +87,7 @@ Partial Public Class frm_Aviso_Estoque_Minimo
 
             Application.DoEvents()
 
-            For Linha = 0 To dgv_Pesquisa_Minimo_Filial.RowCount - 1
+            For Linha As Integer = 0 To dgv_Pesquisa_Minimo_Filial.RowCount - 1
 
                 ' The dates are only overwritten when the cell holds a valid date and are not
                 ' cleared for each row. A row with an empty or invalid date reuses the last valid

@@ -288,7 +288,7 @@ Partial Public Class frm_Busca_Orcamentos_Pendentes
                                 Application.DoEvents()
                                 ' Aliquota_ICMS is not assigned in this branch; the item insert
                                 ' writes whatever it holds after this call.
-                                Get_Aliquota_ICMS(Codigo_Material_Ficha_Tecnica, Codigo_Lancamento, Codigo_Aliquota, False)
+                                Aliquota_ICMS = Get_Aliquota_ICMS_Nota(Codigo_Material_Ficha_Tecnica, Codigo_Lancamento, Codigo_Aliquota, False)
                             Else
                                 Aliquota_ICMS = "0,00"
                             End If

@@ -255,11 +255,11 @@ Partial Public Class frm_Busca_Pedidos_Pendentes
                             Exit Sub
                         End If
 
-                        ' Get_Aliquota_ICMS fills the shared Aliquota_ICMS used by the insert
+                        ' Get_Aliquota_ICMS_Nota gives the shared Aliquota_ICMS used by the insert
                         ' below. The fallback "0,00" is written with a comma because CDbl parses
                         ' it in the decimal-comma culture the formatting relies on.
                         If IsNumeric(rPesquisa.Fields("CD_IMPORTACAO").Value) Then
-                            Get_Aliquota_ICMS(rPesquisa.Fields("CD_MATERIAL").Value, tCodigoNota, tNat)
+                            Aliquota_ICMS = Get_Aliquota_ICMS_Nota(rPesquisa.Fields("CD_MATERIAL").Value, tCodigoNota, tNat)
                         Else
                             Aliquota_ICMS = "0,00"
                         End If
@@ -696,7 +696,7 @@ Partial Public Class frm_Busca_Pedidos_Pendentes
 
                                 frm_Principal.st_Status.Text = "Aguarde... Buscando Alíquota ICMS Outras NF."
                                 Application.DoEvents()
-                                Get_Aliquota_ICMS(tProduto, tCodigoNota, tNat, True)
+                                Aliquota_ICMS = Get_Aliquota_ICMS_Nota(tProduto, tCodigoNota, tNat, True)
 
                                 'Buscando Alíquota IPI.
                                 Aliquota_IPI = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, "AL_IPI", "TBL_MATERIAIS", "CD_MATERIAL = " & tProduto, "", "")
@@ -1405,7 +1405,7 @@ Partial Public Class frm_Busca_Pedidos_Pendentes
                                                                                             tipo,
                                                                                             CInt(tImportacao))
                 servicoPagamento.CopiarPagamentos(Mivorio.Empresarial.Entities.Faturamento.OrigemPagamento.NotaFiscal,
-                                                  CInt(tCodigoNota))
+                                                  CInt(tCodigoNota), False)
             End If
 
             ' Success is announced before volumes and CD_PEDIDO are written, so a later error is

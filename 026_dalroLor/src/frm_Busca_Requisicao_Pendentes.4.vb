@@ -353,7 +353,7 @@ Partial Public Class frm_Busca_Requisicao_Pendentes
                                 Application.DoEvents()
 
                                 ' The item insert reads the rate from Aliquota_ICMS.
-                                Get_Aliquota_ICMS(x_CodMat_FT_Gera_Nota,
+                                Aliquota_ICMS = Get_Aliquota_ICMS_Nota(x_CodMat_FT_Gera_Nota,
                                                   x_Nota_Fatura,
                                                   x_Cd_CME,
                                                   False)

@@ -4,6 +4,7 @@ Imports Mivorio.Empresarial.BD
 Imports Mivorio.Empresarial.BD.Tabelas
 Imports Mivorio.Empresarial.Entities.Contabilidade
 Imports Mivorio.Empresarial.Utilitarios
+Imports CreditoPresumido = Mivorio.Empresarial.BD.Tabelas.Contabilidade.CreditoPresumido
 
 Partial Public Class frm_CME
     Inherits System.Windows.Forms.Form

@@ -5,6 +5,7 @@ Imports Mivorio.Empresarial.BD.Tabelas
 Imports Mivorio.Empresarial.BD.Tabelas.Contabilidade
 Imports Mivorio.Empresarial.Entities
 Imports Mivorio.Empresarial.Entities.Contabilidade
+Imports ClassificacaoTributariaCstIbCb = Mivorio.Empresarial.Entities.Contabilidade.ClassificacaoTributaria
 
 #End Region
 

@@ -1071,7 +1071,7 @@ Public Class frm_Carteira_Forma_Pagamento_Vinculada
                     ' ValidarFiliaisFormaPagamento. It must still return a DS_FORMA_PAGAMENTO
                     ' column for the line that fills lbl_FrPagto.
                     If validarFiliaisCarteiraPagamento Then
-                        Select_Pesquisa = ValidarFiliaisFormaPagamento(txt_FrPagto.Text)
+                        Select_Pesquisa = ValidarFiliaisFormaPagamento(CInt(txt_FrPagto.Text), False, False)
                     Else
                         Select_Pesquisa = "SELECT DS_FORMA_PAGAMENTO FROM DBO.TBL_FINANCEIRO_FORMAS_PAGAMENTO WHERE CD_FORMA_PAGAMENTO = " & Formata_Codigo(txt_FrPagto.Text) & " AND X_ATIVO = 1"
                     End If

@@ -40,7 +40,7 @@ Partial Public Class frm_Clientes
     Private Sub txt_RG_DtEmissao_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_RG_DtEmissao.KeyPress
         ' Numeros takes the character code from AscW and returns the character to keep, which
         ' replaces the typed key.
-        e.KeyChar = Numeros(AscW(e.KeyChar))
+        e.KeyChar = ChrW(Numeros(AscW(e.KeyChar)))
     End Sub
     ''' <summary>
     ''' This uses the same rule as the admission date: blank is allowed, and a date Format_Data
@@ -96,7 +96,7 @@ Partial Public Class frm_Clientes
         Call ComFocus(Me, txt_CEP_Trabalho, "Número do CEP de Trabalho.", 1)
     End Sub
     Private Sub txt_CEP_Trabalho_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_CEP_Trabalho.KeyPress
-        e.KeyChar = Numeros(AscW(e.KeyChar))
+        e.KeyChar = ChrW(Numeros(AscW(e.KeyChar)))
     End Sub
     Private Sub txt_CEP_Trabalho_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_CEP_Trabalho.LostFocus
         Call SemFocus(Me, txt_CEP_Trabalho)
@@ -145,7 +145,7 @@ Partial Public Class frm_Clientes
     ''' This one handler filters keystrokes for both txt_DDD and txt_DDD_Trabalho.
     ''' </summary>
     Private Sub txt_DDD_Trabalho_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_DDD.KeyPress, txt_DDD_Trabalho.KeyPress
-        e.KeyChar = Numeros(AscW(e.KeyChar))
+        e.KeyChar = ChrW(Numeros(AscW(e.KeyChar)))
     End Sub
     Private Sub txt_DDD_Trabalho_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DDD.LostFocus
         Call SemFocus(Me, txt_DDD_Trabalho)
@@ -155,7 +155,7 @@ Partial Public Class frm_Clientes
         Call ComFocus(Me, txt_Telefone_Trabalho, "Número do Telefone de Trabalho.")
     End Sub
     Private Sub txt_Telefone_Trabalho_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Telefone_Trabalho.KeyPress
-        e.KeyChar = Numeros(AscW(e.KeyChar))
+        e.KeyChar = ChrW(Numeros(AscW(e.KeyChar)))
     End Sub
     Private Sub txt_Telefone_Trabalho_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Telefone_Trabalho.LostFocus
         Call SemFocus(Me, txt_Telefone_Trabalho)
@@ -210,7 +210,7 @@ Partial Public Class frm_Clientes
         Call ComFocus(Me, txt_NrDDD_Residencia, "Número do DDD Residêncial.")
     End Sub
     Private Sub txt_NrDDD_Residencia_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_DDD.KeyPress, txt_NrDDD_Residencia.KeyPress
-        e.KeyChar = Numeros(AscW(e.KeyChar))
+        e.KeyChar = ChrW(Numeros(AscW(e.KeyChar)))
     End Sub
     Private Sub txt_NrDDD_Residencia_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DDD.LostFocus
         Call SemFocus(Me, txt_NrDDD_Residencia)
@@ -220,7 +220,7 @@ Partial Public Class frm_Clientes
         Call ComFocus(Me, txt_Telefone_Residencia, "Número do Telefone Residêncial.")
     End Sub
     Private Sub txt_Telefone_Residencia_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Telefone_Residencia.KeyPress
-        e.KeyChar = Numeros(AscW(e.KeyChar))
+        e.KeyChar = ChrW(Numeros(AscW(e.KeyChar)))
     End Sub
     Private Sub txt_Telefone_Residencia_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Telefone_Residencia.LostFocus
         Call SemFocus(Me, txt_Telefone_Residencia)
@@ -274,7 +274,7 @@ Partial Public Class frm_Clientes
     Private Sub txt_VlOutras_Rendas_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_VlOutras_Rendas.KeyPress
         ' NumerosD also receives the current text. That text is read from Me.ActiveControl rather
         ' than from sender, so the check uses whichever control the form reports as active.
-        e.KeyChar = NumerosD(AscW(e.KeyChar), Me.ActiveControl.Text)
+        e.KeyChar = ChrW(NumerosD(AscW(e.KeyChar), Me.ActiveControl.Text))
     End Sub
     Private Sub txt_VlOutras_Rendas_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_VlOutras_Rendas.LostFocus
         Call SemFocus(Me, txt_VlOutras_Rendas)
@@ -302,7 +302,7 @@ Partial Public Class frm_Clientes
         Call ComFocus(Me, txt_VlFinanciamento, "Valores de Financiamentos.")
     End Sub
     Private Sub txt_VlFinanciamento_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_VlFinanciamento.KeyPress
-        e.KeyChar = NumerosD(AscW(e.KeyChar), Me.ActiveControl.Text)
+        e.KeyChar = ChrW(NumerosD(AscW(e.KeyChar), Me.ActiveControl.Text))
     End Sub
     Private Sub txt_VlFinanciamento_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_VlFinanciamento.LostFocus
         Call SemFocus(Me, txt_VlFinanciamento)
@@ -325,7 +325,7 @@ Partial Public Class frm_Clientes
         Call ComFocus(Me, txt_VlAluguel, "Valor de Aluguel.")
     End Sub
     Private Sub txt_VlAluguel_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_VlAluguel.KeyPress
-        e.KeyChar = NumerosD(AscW(e.KeyChar), Me.ActiveControl.Text)
+        e.KeyChar = ChrW(NumerosD(AscW(e.KeyChar), Me.ActiveControl.Text))
     End Sub
     Private Sub txt_VlAluguel_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_VlAluguel.LostFocus
         Call SemFocus(Me, txt_VlAluguel)
@@ -361,7 +361,7 @@ Partial Public Class frm_Clientes
         Call SemFocus(Me, txt_DtAdmissao_Conjuge)
     End Sub
     Private Sub txt_DtAdmissao_Conjuge_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_DtAdmissao_Conjuge.KeyPress
-        e.KeyChar = Numeros(AscW(e.KeyChar))
+        e.KeyChar = ChrW(Numeros(AscW(e.KeyChar)))
     End Sub
     ''' <summary>
     ''' This uses the same rule as the admission date: blank is allowed, and a rejected date keeps
@@ -399,7 +399,7 @@ Partial Public Class frm_Clientes
         Call SemFocus(Me, txt_DtNascimento_Conjuge)
     End Sub
     Private Sub txt_DtNascimento_Conjuge_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_DtNascimento_Conjuge.KeyPress
-        e.KeyChar = Numeros(AscW(e.KeyChar))
+        e.KeyChar = ChrW(Numeros(AscW(e.KeyChar)))
     End Sub
     ''' <summary>
     ''' This uses the same rule as the admission date: blank is allowed, and a rejected date keeps
@@ -427,7 +427,7 @@ Partial Public Class frm_Clientes
         Call SemFocus(Me, txt_DtRegistro_Junta)
     End Sub
     Private Sub txt_DtRegistro_Junta_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_DtRegistro_Junta.KeyPress
-        e.KeyChar = Numeros(AscW(e.KeyChar))
+        e.KeyChar = ChrW(Numeros(AscW(e.KeyChar)))
     End Sub
     ''' <summary>
     ''' This uses the same rule as the admission date: blank is allowed, and a rejected date keeps
@@ -467,7 +467,7 @@ Partial Public Class frm_Clientes
         Call ComFocus(Me, txt_CEP_Trabalho_Conjuge, "Número do CEP de Trabalho.", 1)
     End Sub
     Private Sub txt_CEP_Trabalho_Conjuge_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_CEP_Trabalho_Conjuge.KeyPress
-        e.KeyChar = Numeros(AscW(e.KeyChar))
+        e.KeyChar = ChrW(Numeros(AscW(e.KeyChar)))
     End Sub
     Private Sub txt_CEP_Trabalho_Conjuge_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_CEP_Trabalho_Conjuge.LostFocus
         Call SemFocus(Me, txt_CEP_Trabalho_Conjuge)

@@ -26,9 +26,9 @@ Public Class frm_Clientes_Comentarios
         Me.KeyPreview = True
         dgv_Comentarios = Grade(Me, "dgv_Comentarios")
         Dim Campos = Painel_Campos(Me, 160)
-        Linha(Campos, "Cliente", lbl_Entidade)
-        Linha(Campos, "Item", ed_Item)
-        Linha(Campos, "Comentário", txt_Comentario)
+        Linha_Tela(Campos, "Cliente", lbl_Entidade)
+        Linha_Tela(Campos, "Item", ed_Item)
+        Linha_Tela(Campos, "Comentário", txt_Comentario)
         Barra_Botoes(Me, btn_Novo, btn_Salvar, btn_Excluir, New ToolStripSeparator, btn_Sair)
     End Sub
 

@@ -212,7 +212,7 @@ Partial Public Class frm_Compras_Cotacao_Multipla
                 Cursor.Current = Cursors.WaitCursor
                 Application.DoEvents()
 
-                Dim resultado As ResultadoServico
+                Dim resultado As Mivorio.Empresarial.Negocios.ServicoResposta
 
                 ' The send runs on a thread-pool thread and Wait blocks this thread until it ends,
                 ' so addresses go out one at a time. Awaiting on the pool keeps the continuation
@@ -284,7 +284,7 @@ Partial Public Class frm_Compras_Cotacao_Multipla
             Dim CnBanco As ADODB.Connection
             ' This local connection hides the CnBanco used elsewhere in the form, so the insert
             ' and the attachment rows go through ConexaoBd's connection.
-            CnBanco = ConexaoBd.CnBanco()
+            CnBanco = ConexaoBd.CnBanco
 
             Tabela = "INSERT INTO DBO.TBL_EMAIL_ENVIADO (CD_USUARIO, CD_USUARIOAT, DS_ASSUNTO, DS_EMAIL_DESTINATARIO, DS_EMAIL_REMETENTE, DS_MENSAGEM) " &
                      "VALUES " &

@@ -22,7 +22,7 @@ Partial Public Class frm_Compras_Solicitacao_Transferencias
             With TbSolicitacao
                 Dim strSql As String = ""
                 If .State = 1 Then .Close()
-                Call Loading_Principal()
+                Call Loading_Principal(True)
                 ' The second placeholder adds the filter from the user's purchasing settings, so a
                 ' request launched by another user can come back with zero rows even though it
                 ' exists.

@@ -198,7 +198,7 @@ Public Class frm_Confirmacao_Entrega_Notas_Fiscais
             ' data.
             Dim Nr_Linhas As Integer = dgv_Nota_Fiscal.RowCount - 1
 
-            For Linha = 0 To Nr_Linhas
+            For Linha As Integer = 0 To Nr_Linhas
                 'NOTA NÃO ESTIVER EM BRANCO
                 If Not IsDBNull(dgv_Nota_Fiscal.Rows(Linha).Cells("X_GERAR").Value) Then
                     'SOMENTE NOTAS MARCADAS PARA GERAÇÃO

@@ -26,9 +26,9 @@ Public Class frm_Consulta_Estoque_Almoxarifado
         Me.KeyPreview = True
         dgv_Estoque = Grade(Me, "dgv_Estoque")
         Dim Campos = Painel_Campos(Me, 110)
-        Linha(Campos, "Filial", txt_Filial, btn_Filial, lbl_Filial)
-        Linha(Campos, "Almoxarifado", txt_Almoxarifado, btn_Almoxarifado, lbl_Almoxarifado)
-        Linha(Campos, "", chk_Com_Estoque)
+        Linha_Tela(Campos, "Filial", txt_Filial, btn_Filial, lbl_Filial)
+        Linha_Tela(Campos, "Almoxarifado", txt_Almoxarifado, btn_Almoxarifado, lbl_Almoxarifado)
+        Linha_Tela(Campos, "", chk_Com_Estoque)
         Barra_Botoes(Me, btn_Pesquisar, New ToolStripSeparator, btn_Sair)
     End Sub
 

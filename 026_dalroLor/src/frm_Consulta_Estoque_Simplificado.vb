@@ -23,8 +23,8 @@ Public Class frm_Consulta_Estoque_Simplificado
         Me.KeyPreview = True
         dgv_Estoque = Grade(Me, "dgv_Estoque")
         Dim Campos = Painel_Campos(Me, 80)
-        Linha(Campos, "Produto", txt_Produto, btn_Produto, lbl_Produto)
-        Linha(Campos, "Estoque Total", lbl_Total)
+        Linha_Tela(Campos, "Produto", txt_Produto, btn_Produto, lbl_Produto)
+        Linha_Tela(Campos, "Estoque Total", lbl_Total)
         Barra_Botoes(Me, btn_Pesquisar, New ToolStripSeparator, btn_Sair)
     End Sub
 

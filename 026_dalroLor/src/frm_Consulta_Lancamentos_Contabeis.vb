@@ -44,8 +44,8 @@ Public Class frm_Consulta_Lancamentos_Contabeis
         Me.KeyPreview = True
         dgv_Lancamentos = Grade(Me, "dgv_Lancamentos")
         Dim Campos = Painel_Campos(Me, 80)
-        Linha(Campos, "Conta Débito", txt_Conta_Debito, btn_Conta_Debito, lbl_Conta_Debito)
-        Linha(Campos, "Conta Crédito", txt_Conta_Credito, btn_Conta_Credito, lbl_Conta_Credito)
+        Linha_Tela(Campos, "Conta Débito", txt_Conta_Debito, btn_Conta_Debito, lbl_Conta_Debito)
+        Linha_Tela(Campos, "Conta Crédito", txt_Conta_Credito, btn_Conta_Credito, lbl_Conta_Credito)
         Barra_Botoes(Me, btn_Pesquisar, New ToolStripSeparator, btn_Sair)
     End Sub
 

@@ -367,7 +367,7 @@ Public Class frm_Contabil_Historicos
                     ' For an existing code the fields are written onto whatever row TbHistoricos
                     ' is on, so it must have been opened by Localizar for this same code. Typing
                     ' an existing code triggers that load through txt_Codigo_Validating.
-                    If Verifica_Existe(txt_Codigo.Text, "TBL_CONTABIL_HISTORICO") = False Then
+                    If Verifica_Existe(txt_Codigo.Text, "TBL_CONTABIL_HISTORICO", "CD_HISTORICO") = False Then
                         .AddNew()
                         ' The creator is set only on insert and kept on later updates, while
                         ' CD_USUARIOAT is rewritten on every save.
@@ -664,7 +664,7 @@ Public Class frm_Contabil_Historicos
                 ' if the user declines.
                 If TbPermissoes("X_ALTERAR").Value = True Then
                     If btn_Editar.Enabled = False Then
-                        If Verifica_Localizar(txt_Codigo.Text, "TBL_CONTABIL_HISTORICO") Then
+                        If Verifica_Localizar(txt_Codigo.Text, "TBL_CONTABIL_HISTORICO", "CD_HISTORICO") Then
                             If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = MsgBoxResult.Yes Then
                                 Call Gravar()
                             Else

@@ -30,11 +30,11 @@ Public Class frm_Contatos
         Me.KeyPreview = True
         dgv_Contatos = Grade(Me, "dgv_Contatos")
         Dim Campos = Painel_Campos(Me, 200)
-        Linha(Campos, "Entidade / Contato", lbl_Entidade, lbl_Cod)
-        Linha(Campos, "Nome", txt_Contato)
-        Linha(Campos, "DDD / Telefone", txt_DDD, txt_Telefone)
-        Linha(Campos, "E-mail", txt_Email)
-        Linha(Campos, "Observações", txt_OBS)
+        Linha_Tela(Campos, "Entidade / Contato", lbl_Entidade, lbl_Cod)
+        Linha_Tela(Campos, "Nome", txt_Contato)
+        Linha_Tela(Campos, "DDD / Telefone", txt_DDD, txt_Telefone)
+        Linha_Tela(Campos, "E-mail", txt_Email)
+        Linha_Tela(Campos, "Observações", txt_OBS)
         Barra_Botoes(Me, btn_Novo, btn_Salvar, btn_Excluir, New ToolStripSeparator, btn_Sair)
     End Sub
 

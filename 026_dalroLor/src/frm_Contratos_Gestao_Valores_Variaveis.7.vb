@@ -28,7 +28,7 @@ Partial Public Class frm_Contratos_Gestao_Valores_Variaveis
             ' And, not AndAlso, so all three conditions are evaluated even when the unit value is
             ' empty.
             If ControlarBloqueioValorConvertidoContrato(moedaPadrao, codigoContrato) And txt_VlUnitario.Text <> "" _
-                And moedaPadrao.ToInteger(0) > 1 Then
+                And Funcoes.ToInteger(moedaPadrao, 0) > 1 Then
 
                 txtValorConvertido.Enabled = True
                 Label9.Enabled = True

@@ -51,7 +51,7 @@ Partial Public Class frm_ControleEntrega
     ''' </summary>
     Private Sub frm_Comissao_Manutencao_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
 
-        Call New TabOrderManager(Me)
+        Dim tabOrder As New TabOrderManager(Me)
 
         Try
 

@@ -201,7 +201,7 @@ Partial Public Class frm_Custos_Orcados
             formPesquisaPadraoPraticagem.ShowDialog()
 
             If Codigo_Pesquisado > 0 Then
-                Empresarial.FuncoesPraticagem.BuscaNomePesquisaSecundaria(CStr(Codigo_Pesquisado), "TBL_CONTABIL_PLANO_CONTAS_GERENCIAL", lblContaGerencial, txtContaGerencial, "DS_CONTA_GERENCIAL", "CD_CONTA_GERENCIAL", "", True, False)
+                FuncoesPraticagem.BuscaNomePesquisaSecundaria(CStr(Codigo_Pesquisado), "TBL_CONTABIL_PLANO_CONTAS_GERENCIAL", lblContaGerencial, txtContaGerencial, "DS_CONTA_GERENCIAL", "CD_CONTA_GERENCIAL", "", True, False)
             End If
 
         Catch ex As Exception
@@ -218,7 +218,7 @@ Partial Public Class frm_Custos_Orcados
             lblContaGerencial.Text = ""
             Provider_Erro(frm_Principal.ErrorProvider, txtContaGerencial, "", ErrorIconAlignment.MiddleLeft)
         Else
-            Empresarial.FuncoesPraticagem.BuscaNomePesquisaSecundaria(txtContaGerencial.Text, "TBL_CONTABIL_PLANO_CONTAS_GERENCIAL", lblContaGerencial, txtContaGerencial, "DS_CONTA_GERENCIAL", "CD_CONTA_GERENCIAL", "", True, False)
+            FuncoesPraticagem.BuscaNomePesquisaSecundaria(txtContaGerencial.Text, "TBL_CONTABIL_PLANO_CONTAS_GERENCIAL", lblContaGerencial, txtContaGerencial, "DS_CONTA_GERENCIAL", "CD_CONTA_GERENCIAL", "", True, False)
         End If
     End Sub
 

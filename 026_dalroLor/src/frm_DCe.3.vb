@@ -150,7 +150,7 @@ Partial Public Class frm_DCe
             If IsNumeric(txtCliente.Text) Then
                 ' IsNumeric also accepts values outside the Integer range. For those, CInt throws,
                 ' and the exception is reported without cancelling.
-                Dim _entidade = _contexto.BuscarTodosRegistros(Of Entidade)().
+                Dim _entidade = _contexto.BuscarTodosRegistros(Of Mivorio.Empresarial.BD.Tabelas.Entidade)().
                     FirstOrDefault(Function(x) x.Codigo = CInt(txtCliente.Text))
                 If _entidade IsNot Nothing Then
                     txtCliente.Text = _entidade.Codigo.ToString()
@@ -195,7 +195,7 @@ Partial Public Class frm_DCe
 
             'Se o conteúdo for numérico, procura um registro válido que possua o código informado.
             If IsNumeric(txtTransportador.Text) Then
-                Dim _entidade = _contexto.BuscarTodosRegistros(Of Entidade)().
+                Dim _entidade = _contexto.BuscarTodosRegistros(Of Mivorio.Empresarial.BD.Tabelas.Entidade)().
                     FirstOrDefault(Function(x) x.Codigo = CInt(txtTransportador.Text))
 
                 If _entidade IsNot Nothing Then

@@ -34,15 +34,15 @@ Partial Public Class frm_Email
 
 #Region " Tratamento dos TextBox "
 #Region " txt_Rementente "
-    Private Sub txt_Rementente_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Rementente_GotFocus(sender As Object, e As EventArgs) Handles txt_Rementente.GotFocus
         ComFocus(Me, txt_Rementente, "Email do Remetente.", 0)
     End Sub
 
-    Private Sub txt_Rementente_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Rementente_LostFocus(sender As Object, e As EventArgs) Handles txt_Rementente.LostFocus
         SemFocus(Me, txt_Rementente, 1)
     End Sub
 
-    Private Sub txt_Rementente_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_Rementente_Validating(sender As Object, e As CancelEventArgs) Handles txt_Rementente.Validating
         Try
             ' Trim makes a box holding only spaces count as empty.
             If Trim(txt_Rementente.Text) = "" Then
@@ -60,15 +60,15 @@ Partial Public Class frm_Email
     End Sub
 #End Region
 #Region " txt_Destinatario "
-    Private Sub txt_Destinatario_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Destinatario_GotFocus(sender As Object, e As EventArgs) Handles txt_Destinatario.GotFocus
         ComFocus(Me, txt_Destinatario, "Email do Destinatário.", 0)
     End Sub
 
-    Private Sub txt_Destinatario_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Destinatario_LostFocus(sender As Object, e As EventArgs) Handles txt_Destinatario.LostFocus
         SemFocus(Me, txt_Destinatario, 1)
     End Sub
 
-    Private Sub txt_Destinatario_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_Destinatario_Validating(sender As Object, e As CancelEventArgs) Handles txt_Destinatario.Validating
         Try
             If Trim(txt_Destinatario.Text) = "" Then
                 ' An empty recipient turns the box back on, even if FormShow turned it off for a
@@ -87,15 +87,15 @@ Partial Public Class frm_Email
     End Sub
 #End Region
 #Region " txt_Assunto "
-    Private Sub txt_Assunto_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Assunto_GotFocus(sender As Object, e As EventArgs) Handles txt_Assunto.GotFocus
         ComFocus(Me, txt_Assunto, "Assunto do Email.", 0)
     End Sub
 
-    Private Sub txt_Assunto_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Assunto_LostFocus(sender As Object, e As EventArgs) Handles txt_Assunto.LostFocus
         SemFocus(Me, txt_Assunto, 1)
     End Sub
 
-    Private Sub txt_Assunto_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_Assunto_Validating(sender As Object, e As CancelEventArgs) Handles txt_Assunto.Validating
         Try
             If Trim(txt_Assunto.Text) = "" Then
                 Provider_Erro(frm_Principal.ErrorProvider, _
@@ -111,15 +111,15 @@ Partial Public Class frm_Email
     End Sub
 #End Region
 #Region " txt_Mensagem "
-    Private Sub txt_Mensagem_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Mensagem_GotFocus(sender As Object, e As EventArgs) Handles txt_Mensagem.GotFocus
         ComFocus(Me, txt_Mensagem, "Dados da Mensagem de Envio.", 0)
     End Sub
 
-    Private Sub txt_Mensagem_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Mensagem_LostFocus(sender As Object, e As EventArgs) Handles txt_Mensagem.LostFocus
         SemFocus(Me, txt_Mensagem, 1)
     End Sub
 
-    Private Sub txt_Mensagem_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_Mensagem_Validating(sender As Object, e As CancelEventArgs) Handles txt_Mensagem.Validating
         Try
             If Trim(txt_Mensagem.Text) = "" Then
                 Provider_Erro(frm_Principal.ErrorProvider, _
@@ -137,7 +137,7 @@ Partial Public Class frm_Email
 #End Region
 
 #Region " Form "
-    Private Sub frm_Email_Shown(sender As Object, e As EventArgs)
+    Private Sub frm_Email_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         FormShow()
     End Sub
 
@@ -291,12 +291,12 @@ Partial Public Class frm_Email
 #End Region
 
 #Region " Botoes "
-    Private Sub btn_Cancelar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Cancelar_Click(sender As Object, e As EventArgs) Handles btn_Cancelar.Click
         ' Dispose closes the form, and the chosen attachments are lost with it.
         Me.Dispose()
     End Sub
 
-    Private Sub btn_Contatos_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Contatos_Click(sender As Object, e As EventArgs) Handles btn_Contatos.Click
         ' frm_Nome passes this form's name to the contacts search. The same search form is used
         ' for the blind-copy lookup, which is told apart only by the suffix added in
         ' btn_Copia_Oculta_Click.
@@ -304,7 +304,7 @@ Partial Public Class frm_Email
         Centra_Pesquisa(frm_PesqEmail_Contatos, "", False, False)
     End Sub
 
-    Private Sub btn_Anexo_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Anexo_Click(sender As Object, e As EventArgs) Handles btn_Anexo.Click
         Try
             Dim abrir_Doc As New Windows.Forms.OpenFileDialog()
             abrir_Doc.Title = "Selecione o Documento"
@@ -328,7 +328,7 @@ Partial Public Class frm_Email
         End Try
     End Sub
 
-    Private Sub btn_Remover_Anexo_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Remover_Anexo_Click(sender As Object, e As EventArgs) Handles btn_Remover_Anexo.Click
         Try
             If MsgBox("Confirma Remover Anexo?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.No Then Exit Sub
 
@@ -348,7 +348,7 @@ Partial Public Class frm_Email
         SemFocus(Me, txt_Copia_Oculta, 1)
     End Sub
 
-    Private Sub btn_Copia_Oculta_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Copia_Oculta_Click(sender As Object, e As EventArgs) Handles btn_Copia_Oculta.Click
         ' The "_Copia_Oculta" suffix sends the chosen contact to the blind-copy box instead of the
         ' recipient box.
         frm_Nome = Me.Name & "_Copia_Oculta"

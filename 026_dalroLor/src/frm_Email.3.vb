@@ -5,7 +5,7 @@ Partial Public Class frm_Email
 
     Friend WithEvents lst_Anexos As System.Windows.Forms.ListBox
 
-    Private Sub frm_Email_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frm_Email_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         ' An error while releasing the form is reported with this method's name instead of being
         ' thrown.
         Try : Procedures.Libera_Form(Me) : Catch ex As Exception : Trata_Erros(ex.Message & vbNewLine &
@@ -19,7 +19,7 @@ Partial Public Class frm_Email
         Return Funcoes.retornarValorConsulta(Of String)(sSQL, Nothing, False)
     End Function
 
-    Private Sub frm_Email_Load(sender As Object, e As EventArgs)
+    Private Sub frm_Email_Load(sender As Object, e As EventArgs) Handles Me.Load
         FormLoad()
     End Sub
 

@@ -496,10 +496,10 @@ Partial Public Class frm_Email
     ''' </summary>
     Private Function ValidarAssuntoMensagem(ByVal numeroDocumento As String) As String
 
-        Dim usuarioServico = New Repositorio.ConfiguracoesEmpresa.BuscarUsuarioServico(BancoDeDados.Contexto)
+        Dim usuarioServico = New Repositorio.ConfiguracoesEmpresa.BuscarUsuarioServico(_contexto)
         Dim configuracoesUsuario = usuarioServico.BuscarUsuarioId(Codigo_Usuario)
 
-        Dim servicoEmail = New Repositorio.Administracao.Email.BuscaEmailServico(BancoDeDados.Contexto)
+        Dim servicoEmail = New Repositorio.Administracao.Email.BuscaEmailServico(_contexto)
         ' configEmail may be Nothing; each check below then falls back or leaves the text as it
         ' is.
         Dim configEmail = servicoEmail.BuscarConfiguracoesEmail(configuracoesUsuario.CodigoConfiguracaoEmail)

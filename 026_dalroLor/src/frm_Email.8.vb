@@ -79,7 +79,7 @@ Partial Public Class frm_Email
     ''' <remarks>
     ''' [A chamada desta função não deve mais ser realizada]
     ''' </remarks>
-    Private Sub btn_Enviar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Enviar_Click(sender As Object, e As EventArgs) Handles btn_Enviar.Click
 
         ' The counters start from zero on every click, so they count only the current send.
         contaEmailsEnviados = 0
@@ -127,7 +127,7 @@ Partial Public Class frm_Email
 
 
             '-> Faz a chamada para enviar email
-            If Enviar_Email(Ds_Smtp, Ds_Senha, Nr_Porta, X_SSL, txt_Destinatario.Text, True) Then
+            If Envia_Email(Ds_Smtp, Ds_Senha, Nr_Porta, X_SSL, txt_Destinatario.Text, True) Then
                 retorno = True
             End If
 

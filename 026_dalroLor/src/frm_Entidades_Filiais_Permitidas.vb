@@ -615,7 +615,7 @@ Sair:       st_Status.Text = "Pronto."
                     .MoveFirst()
                     Do While Not .EOF
                         'Finalmente Gravando
-                        Dim Tr_Gravacao As ADODB.Connection = ConexaoBd.CnBanco()
+                        Dim Tr_Gravacao As ADODB.Connection = ConexaoBd.CnBanco
 
                         ' This renumbers the entity's items as 1, 2, 3... in the order the rows
                         ' are read, matching each row by its old CD_ITEM. Example: if items 1 and

@@ -24,7 +24,7 @@ Public Class frm_Entidades_Grupos
             "(CD_CODUSUARIO = " & Codigo_Usuario & ")"
 
             Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, TbPermissoes, sSql)
-            sSql = String$(0, vbNullChar)
+            sSql = StrDup(0, vbNullChar)
 
             If TbPermissoes.Fields("X_INCLUIR").Value = False And TbPermissoes.Fields("X_EXCLUIR").Value = False And TbPermissoes.Fields("X_ALTERAR").Value = False Then ' Somente Leitura
                 Me.Text = Me.Text & " - SOMENTE LEITURA"
@@ -298,7 +298,7 @@ Public Class frm_Entidades_Grupos
                 If .State = 0 Then
                     sSql = "SELECT * FROM DBO.TBL_ENTIDADES_GRUPO WHERE (CD_GRUPO = 0)"
                     .Open(sSql, , CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
-                    sSql = String$(0, vbNullChar)
+                    sSql = StrDup(0, vbNullChar)
                 Else
                     ' If the recordset is open but there is no saved code, whatever it holds is
                     ' replaced by the empty query before the insert. With a saved code, the row
@@ -308,7 +308,7 @@ Public Class frm_Entidades_Grupos
                         .Close()
                         sSql = "SELECT * FROM DBO.TBL_ENTIDADES_GRUPO WHERE (CD_GRUPO = 0)"
                         .Open(sSql, , CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
-                        sSql = String$(0, vbNullChar)
+                        sSql = StrDup(0, vbNullChar)
                     End If
                 End If
 
@@ -374,7 +374,7 @@ Public Class frm_Entidades_Grupos
                 .Open(sSql, , CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
                 ' Cleared at once so a later call without a new search does nothing.
                 Codigo_Pesquisado = 0
-                sSql = String$(0, vbNullChar)
+                sSql = StrDup(0, vbNullChar)
 
                 If IsNumeric(.Fields("CD_GRUPO").Value) = True Then Me.lbl_Cod.Text = .Fields("CD_GRUPO").Value
                 If IsNumeric(.Fields("CD_GRUPO").Value) = True Then Me.txt_Codigo.Text = .Fields("CD_GRUPO").Value
@@ -757,7 +757,7 @@ Public Class frm_Entidades_Grupos
                             "FROM DBO.TBL_ENTIDADES_GRUPO " & _
                             "WHERE (CD_GRUPO = " & Me.txt_Codigo.Text & ")"
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, TbPesquisa, sSql)
-                    sSql = String$(0, vbNullChar)
+                    sSql = StrDup(0, vbNullChar)
 
                     ' A found code loads the record. Otherwise the typed code is cleared and the
                     ' form returns to a new record, which may first offer to save.

@@ -260,7 +260,7 @@ Public Class frm_Entidades_Pedidos_Web
         Try
 
             If btn_Salvar.Enabled = False Then Exit Sub
-            SendKeys.Send(Cd_Salvar_Proximo)
+            SendKeys.Send("{TAB}")
 
             frm_Principal.st_Status.Text = "Aguarde! Gravando Dados..."
             Application.DoEvents()

@@ -26,8 +26,8 @@ Public Class frm_Entidades_Pessoas_Autorizadas
         Me.KeyPreview = True
         dgv_Pessoas = Grade(Me, "dgv_Pessoas")
         Dim Campos = Painel_Campos(Me, 80)
-        Linha(Campos, "Cliente", lbl_Entidade)
-        Linha(Campos, "Pessoa Autorizada", txt_Pessoa_Autorizada, btn_Pessoa_Autorizada, lbl_Pessoa_Autorizada)
+        Linha_Tela(Campos, "Cliente", lbl_Entidade)
+        Linha_Tela(Campos, "Pessoa Autorizada", txt_Pessoa_Autorizada, btn_Pessoa_Autorizada, lbl_Pessoa_Autorizada)
         Barra_Botoes(Me, btn_Incluir, btn_Excluir, New ToolStripSeparator, btn_Sair)
     End Sub
 

@@ -26,8 +26,8 @@ Public Class frm_Entidades_Produtos_Exercito
         Me.KeyPreview = True
         dgv_Produtos = Grade(Me, "dgv_Produtos")
         Dim Campos = Painel_Campos(Me, 80)
-        Linha(Campos, "Entidade", lbl_Entidade)
-        Linha(Campos, "Produto", txt_Produto, btn_Produto, lbl_Produto)
+        Linha_Tela(Campos, "Entidade", lbl_Entidade)
+        Linha_Tela(Campos, "Produto", txt_Produto, btn_Produto, lbl_Produto)
         Barra_Botoes(Me, btn_Incluir, btn_Excluir, New ToolStripSeparator, btn_Sair)
     End Sub
 

@@ -27,9 +27,8 @@ Partial Public Class frm_Filial
     Private Sub txt_Conta_CTB_Juros_Pag_GotFocus(sender As Object, e As EventArgs) Handles txt_Conta_CTB_Juros_Pag.GotFocus
         Try
 
-            ' ComFocus receives the hint text for this field. The last argument is passed as given
-            ' and differs between fields.
-            Call ComFocus(Me, txt_Conta_CTB_Juros_Pag, "Código da Conta Contábil Juros de Pagamentos.", GroupBox.VISAO2)
+            ' ComFocus receives the hint text for this field; 1 adds the search-key hint.
+            Call ComFocus(Me, txt_Conta_CTB_Juros_Pag, "Código da Conta Contábil Juros de Pagamentos.", 1)
 
         Catch ex As Exception
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
@@ -436,11 +435,11 @@ Partial Public Class frm_Filial
     End Sub
 
     Private Sub txt_Conta_CTB_RecebimentoAVista_GotFocus(sender As Object, e As EventArgs) Handles txt_Conta_CTB_RecebimentoAVista.GotFocus
-        Call ComFocus(Me, txt_Conta_CTB_RecebimentoAVista, "Código da Conta Contábil de Recebimentos à Vista.", GroupBox.VISAO2)
+        Call ComFocus(Me, txt_Conta_CTB_RecebimentoAVista, "Código da Conta Contábil de Recebimentos à Vista.", 1)
     End Sub
 
     Private Sub txt_Conta_CTB_RecebimentoAVista_LostFocus(sender As Object, e As EventArgs) Handles txt_Conta_CTB_RecebimentoAVista.LostFocus
-        Call SemFocus(Me, txt_Conta_CTB_RecebimentoAVista, GroupBox.VISAO2)
+        Call SemFocus(Me, txt_Conta_CTB_RecebimentoAVista, 1)
     End Sub
 
     Private Sub txt_Conta_CTB_RecebimentoAVista_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Conta_CTB_RecebimentoAVista.KeyDown
@@ -523,11 +522,11 @@ Partial Public Class frm_Filial
     End Sub
 
     Private Sub txt_Conta_Caixa_Recebimentos_GotFocus(sender As Object, e As EventArgs) Handles txt_Conta_Caixa_Recebimentos.GotFocus
-        Call ComFocus(Me, txt_Conta_Caixa_Recebimentos, "Código da Conta Caixa de Recebimentos.", GroupBox.VISAO2)
+        Call ComFocus(Me, txt_Conta_Caixa_Recebimentos, "Código da Conta Caixa de Recebimentos.", 1)
     End Sub
 
     Private Sub txt_Conta_Caixa_Recebimentos_LostFocus(sender As Object, e As EventArgs) Handles txt_Conta_Caixa_Recebimentos.LostFocus
-        Call SemFocus(Me, txt_Conta_Caixa_Recebimentos, GroupBox.VISAO2)
+        Call SemFocus(Me, txt_Conta_Caixa_Recebimentos, 1)
     End Sub
 
     Private Sub txt_Conta_Caixa_Recebimentos_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Conta_Caixa_Recebimentos.KeyDown

@@ -13,7 +13,7 @@ Partial Public Class frm_Filial
     Private Sub AtualizarCampoTextoCriptografado(tabela As Recordset, nomeColuna As String, valor As String)
         ' Blank input skips encryption and passes "", so the shared setter stores null rather than
         ' an encrypted empty value.
-        Me.AtualizarCampoTabela(tabela, nomeColuna, If(String.IsNullOrWhiteSpace(valor), "", EncryptStringSample.Encrypt(valor)))
+        Me.AtualizarCampoTabela(tabela, nomeColuna, If(String.IsNullOrWhiteSpace(valor), "", Mivorio.Empresarial.Servico.EncryptStringSample.Encrypt(valor)))
     End Sub
 
     Private Sub AtualizarCampoNumerico(tabela As Recordset, nomeColuna As String, valor As Long)

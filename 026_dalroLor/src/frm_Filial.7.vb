@@ -247,7 +247,7 @@ Partial Public Class frm_Filial
                 If Not IsDBNull(.Fields("DS_USUARIO_CIDASC").Value) Then txtUsuarioCidasc.Text = .Fields("DS_USUARIO_CIDASC").Value
                 ' The stored password goes through EncryptStringSample.Decrypt before display,
                 ' while the CIDASC user above is shown as stored.
-                If Not IsDBNull(.Fields("DS_SENHA_CIDASC").Value) Then txtSenhaCidasc.Text = EncryptStringSample.Decrypt(.Fields("DS_SENHA_CIDASC").Value)
+                If Not IsDBNull(.Fields("DS_SENHA_CIDASC").Value) Then txtSenhaCidasc.Text = Mivorio.Empresarial.Servico.EncryptStringSample.Decrypt(.Fields("DS_SENHA_CIDASC").Value)
                 If Not IsDBNull(.Fields("NR_REGISTRO_CIDASC").Value) Then txtNrRegistroCidasc.Text = .Fields("NR_REGISTRO_CIDASC").Value
                 ' CBool also throws on DBNull, which sends control to the Catch. True maps to
                 ' index 1 and False maps to index 0.
@@ -255,8 +255,8 @@ Partial Public Class frm_Filial
 
                 ' Both the SIGA user and the SIGA password go through Decrypt, unlike the CIDASC
                 ' user.
-                If IsColunaNula(TbFilial, "DS_USUARIO_SIGA") = False Then txt_UsuarioConfiguracaoSigaV2.Text = EncryptStringSample.Decrypt(TbFilial.Fields("DS_USUARIO_SIGA").Value)
-                If IsColunaNula(TbFilial, "DS_SENHA_SIGA") = False Then txt_SenhaConfiguracaoSigaV2.Text = EncryptStringSample.Decrypt(TbFilial.Fields("DS_SENHA_SIGA").Value)
+                If IsColunaNula(TbFilial, "DS_USUARIO_SIGA") = False Then txt_UsuarioConfiguracaoSigaV2.Text = Mivorio.Empresarial.Servico.EncryptStringSample.Decrypt(TbFilial.Fields("DS_USUARIO_SIGA").Value)
+                If IsColunaNula(TbFilial, "DS_SENHA_SIGA") = False Then txt_SenhaConfiguracaoSigaV2.Text = Mivorio.Empresarial.Servico.EncryptStringSample.Decrypt(TbFilial.Fields("DS_SENHA_SIGA").Value)
                 ' The SIGA environment number is used as the index directly, without shifting, so
                 ' a value outside the item range throws.
                 If IsColunaNula(TbFilial, "NR_AMBIENTE_SIGA") = False Then cmb_AmbienteConfiguracaoSigaV2.SelectedIndex = TbFilial.Fields("NR_AMBIENTE_SIGA").Value

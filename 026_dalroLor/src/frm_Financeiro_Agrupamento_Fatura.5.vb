@@ -325,7 +325,7 @@ Partial Public Class frm_Financeiro_Agrupamento_Fatura
                                     oRs.Fields("DS_OBS").Value = "Faturas Agrupadas [Doc/Par]: "
                                     oRs.Fields("DS_REFERENTE").Value = "Gerado Múltiplos Títulos"
                                     oRs.Fields("VL_TITULO").Value = CDec(Ls_Valor_Total)
-                                    oRs.Fields("CD_ORIGEM_DADOS").Value = enum_Origem_Dados.Boleto_Agrupado
+                                    oRs.Fields("CD_ORIGEM_DADOS").Value = EnumOrigemDados.Boleto_Agrupado
                                     oRs.Fields("DT_ATUALIZACAO").Value = Ldt_DtAtualizacao
 
                                     If X_Controlar_Vendedor = False Then
@@ -429,7 +429,7 @@ Partial Public Class frm_Financeiro_Agrupamento_Fatura
                                     oRs.Fields("DS_OBS").Value = "Faturas Agrupadas [Doc/Par]: "
                                     oRs.Fields("DS_REFERENTE").Value = "Gerado Múltiplos Títulos"
                                     oRs.Fields("VL_TITULO").Value = CDec(Ls_Valor_Total)
-                                    oRs.Fields("CD_ORIGEM_DADOS").Value = enum_Origem_Dados.Boleto_Agrupado
+                                    oRs.Fields("CD_ORIGEM_DADOS").Value = EnumOrigemDados.Boleto_Agrupado
                                     oRs.Fields("DT_ATUALIZACAO").Value = Ldt_DtAtualizacao
 
                                     If X_Controlar_Vendedor = True Then
@@ -540,7 +540,7 @@ Partial Public Class frm_Financeiro_Agrupamento_Fatura
                                     oRs.Fields("DS_OBS").Value = "Faturas Agrupadas [Doc/Par]: "
                                     oRs.Fields("DS_REFERENTE").Value = "Gerado Múltiplos Títulos"
                                     oRs.Fields("VL_TITULO").Value = CDec(Ls_Valor_Total)
-                                    oRs.Fields("CD_ORIGEM_DADOS").Value = enum_Origem_Dados.Boleto_Agrupado
+                                    oRs.Fields("CD_ORIGEM_DADOS").Value = EnumOrigemDados.Boleto_Agrupado
                                     oRs.Fields("DT_ATUALIZACAO").Value = Ldt_DtAtualizacao
 
                                     If X_Controlar_Vendedor = True Then
@@ -648,7 +648,7 @@ Partial Public Class frm_Financeiro_Agrupamento_Fatura
                                     oRs.Fields("DS_OBS").Value = "Faturas Agrupadas [Doc/Par]: "
                                     oRs.Fields("DS_REFERENTE").Value = "Gerado Múltiplos Títulos"
                                     oRs.Fields("VL_TITULO").Value = CDec(Ls_Valor_Total)
-                                    oRs.Fields("CD_ORIGEM_DADOS").Value = enum_Origem_Dados.Boleto_Agrupado
+                                    oRs.Fields("CD_ORIGEM_DADOS").Value = EnumOrigemDados.Boleto_Agrupado
                                     oRs.Fields("DT_ATUALIZACAO").Value = Ldt_DtAtualizacao
 
                                     If X_Controlar_Vendedor = True Then
@@ -761,7 +761,7 @@ Partial Public Class frm_Financeiro_Agrupamento_Fatura
                                     oRs.Fields("DS_OBS").Value = "Faturas Agrupadas [Doc/Par]: "
                                     oRs.Fields("DS_REFERENTE").Value = "Gerado Múltiplos Títulos"
                                     oRs.Fields("VL_TITULO").Value = CDec(Ls_Valor_Total)
-                                    oRs.Fields("CD_ORIGEM_DADOS").Value = enum_Origem_Dados.Boleto_Agrupado
+                                    oRs.Fields("CD_ORIGEM_DADOS").Value = EnumOrigemDados.Boleto_Agrupado
                                     oRs.Fields("DT_ATUALIZACAO").Value = Ldt_DtAtualizacao
 
                                     If X_Controlar_Vendedor = True Then

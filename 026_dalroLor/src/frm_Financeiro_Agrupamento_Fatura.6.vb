@@ -15,15 +15,15 @@ Partial Public Class frm_Financeiro_Agrupamento_Fatura
     ''' each code, so pieces with spaces or padding match nothing.
     ''' </summary>
     Private Function ObterOpcaoesRelatorio(codigosLancamentoAgrupado As String) As Opcoes_Relatorio
-        Dim banco = IoC.Kernel.Get(Of BancoContexto)()
-        Dim codigos = codigosLancamentoAgrupado.Split("#"c)
-        Dim parcelas = banco.BuscarTodosRegistros(Of TituloReceberParcela)(Function(x) codigos.Contains(CStr(x.CodigoTituloReceber)))
+        Dim banco As BancoContexto = IoC.Kernel.Get(Of BancoContexto)()
+        Dim codigos As String() = codigosLancamentoAgrupado.Split("#"c)
+        Dim parcelas As IQueryable(Of Mivorio.Empresarial.BD.Tabelas.TituloReceberParcela) = banco.BuscarTodosRegistros(Of Mivorio.Empresarial.BD.Tabelas.TituloReceberParcela)(Function(x) codigos.Contains(CStr(x.CodigoTituloReceber)))
         ' This query expression is lazy. It runs only when the report enumerates listaIdsParcelas,
         ' not here.
-        Dim listaParcelas = (From x In parcelas Select x.Codigo)
+        Dim listaParcelas As IEnumerable(Of Integer) = (From x In parcelas Select x.Codigo)
 
         Return New Opcoes_Relatorio With {
-                                            .DadosBoleto = New DadosBoleto_DTO_New With {
+                                            .DadosBoleto = New DadosBoleto With {
                                                 .TipoCodigoBuscaParcela = TipoCodigoBuscaParcela.ListaCodigoParcela,
                                                 .listaIdsParcelas = listaParcelas
                                             }

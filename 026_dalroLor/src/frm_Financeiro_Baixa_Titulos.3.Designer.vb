@@ -1097,7 +1097,7 @@ Partial Class frm_Financeiro_Baixa_Titulos
     Private WithEvents _CD_FORMA_PAGAMENTO As System.Windows.Forms.DataGridViewTextBoxColumn
     Private WithEvents DS_FORMA_PAGAMENTO As System.Windows.Forms.DataGridViewTextBoxColumn
     Private WithEvents DS_ESPECIE As System.Windows.Forms.DataGridViewTextBoxColumn
-    Private WithEvents X_GEROU_REMESSA As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Private WithEvents X_GEROU_REMESSA As System.Windows.Forms.DataGridViewTextBoxColumn
     Private WithEvents CD_CONVENIO As System.Windows.Forms.DataGridViewTextBoxColumn
     Private WithEvents NR_NOSSO_NUMERO As System.Windows.Forms.DataGridViewTextBoxColumn
     Private WithEvents DT_EMISSAO As System.Windows.Forms.DataGridViewTextBoxColumn

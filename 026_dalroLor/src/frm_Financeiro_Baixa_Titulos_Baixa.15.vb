@@ -12,6 +12,7 @@ Imports Mivorio.Empresarial.Dominio.Entidades
 Imports Mivorio.Empresarial.Entities.Contabilidade
 Imports Mivorio.Empresarial.Repositorio.Financeiro
 Imports Mivorio.Empresarial.Servico
+Imports TabelaContabil = Mivorio.Empresarial.BD.Tabelas.Contabilidade.TabelaContabil
 
 Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa
     Inherits System.Windows.Forms.Form
@@ -133,7 +134,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa
 
     Private Function ObterDescricaoCaixa(codigoCaixa As String) As String
         Dim financeiroRepositorio = New FinanceiroRepositorio(RepositorioBaseEmpresarial.ObterInstancia)
-        Return financeiroRepositorio.ObterCaixaPessoaSelecionado(CInt(codigoCaixa))
+        Return financeiroRepositorio.ObterCaixaPessoaSelecionado(CInt(codigoCaixa)).Descricao
     End Function
 
     Private Sub btnCaixa_Click(sender As Object, e As EventArgs) Handles btnCaixa.Click

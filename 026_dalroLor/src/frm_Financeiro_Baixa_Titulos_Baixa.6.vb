@@ -312,7 +312,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa
 
             'Início - Cancela cobrança pendente no MundiPagg
 
-            Dim parcelaParaValidacaoMundiPagg As Mivorio.Empresarial.Entities.Financeiro.TituloReceberParcela = _repositorioFinanceiro.ObterParcelaTituloReceberNumeroParcela(CInt(ed_Lancamento.Text), CInt(ed_NrParcela.Text))
+            Dim parcelaParaValidacaoMundiPagg As Mivorio.Empresarial.BD.Tabelas.TituloReceberParcela = _repositorioFinanceiro.ObterParcelaTituloReceberNumeroParcela(CInt(ed_Lancamento.Text), CInt(ed_NrParcela.Text))
 
             If Not IsNothing(parcelaParaValidacaoMundiPagg?.Convenio) AndAlso
                _repositorioFinanceiro.ObterConvenio(CStr(parcelaParaValidacaoMundiPagg.Convenio.Value)).BoletoMundiPagg Then
@@ -592,7 +592,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa
                     End If
 
 
-                    Dim lancamentosAgrupados As List(Of Mivorio.Empresarial.Entities.Financeiro.TituloReceber) = _repositorioFinanceiro.ObterVendasLancamentosAgrupados(CInt(ed_Lancamento.Text), Variaveis.Codigo_Empresa, Variaveis.Codigo_Filial)
+                    Dim lancamentosAgrupados As List(Of Mivorio.Empresarial.BD.Tabelas.TituloReceber) = _repositorioFinanceiro.ObterVendasLancamentosAgrupados(CInt(ed_Lancamento.Text), Variaveis.Codigo_Empresa, Variaveis.Codigo_Filial)
                     Dim vlRecebido As Decimal = CDec(txt_VlRecebido.Text)
 
                     If lancamentosAgrupados.Count > 0 Then
@@ -759,7 +759,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa
                                         End If
                                     End If
                                 Else
-                                    Dim contabilizadorTitulo As New Mivorio.Empresarial.Negocios.Financeiro.ContabilizacaoBaixaTituloPorItensServico(Mivorio.Empresarial.DBO.RepositorioBaseEmpresarial.ObterInstancia, Mivorio.Empresarial.Entities.Financeiro.Enumeradores.OrigemContabilizacao.BaixaTitulos, Funcoes.ToInteger(ed_Lancamento.Text, 0), Funcoes.ToInteger(ed_Item.Text, 0), Funcoes.ToInteger(ed_NrParcela.Text, 0), LancamentoSaidaOrigem.NotaFaturamento, Nothing, 0)
+                                    Dim contabilizadorTitulo As New Mivorio.Empresarial.Negocios.Financeiro.ContabilizacaoBaixaTituloPorItensServico(Mivorio.Empresarial.DBO.RepositorioBaseEmpresarial.ObterInstancia, Mivorio.Empresarial.Entities.Financeiro.Enumeradores.OrigemContabilizacao.BaixaTitulos, Funcoes.ToInteger(ed_Lancamento.Text, 0), Funcoes.ToInteger(ed_Item.Text, 0), Funcoes.ToInteger(ed_NrParcela.Text, 0), Mivorio.Empresarial.Negocios.Financeiro.LancamentoSaidaOrigem.NotaFaturamento, Nothing, 0)
                                     contabilizadorTitulo.Contabilizar()
                                 End If
                             End If
@@ -776,7 +776,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa
                                         End If
                                     End If
                                 Else
-                                    Dim contabilizadorTitulo As New Mivorio.Empresarial.Negocios.Financeiro.ContabilizacaoBaixaTituloPorItensServico(Mivorio.Empresarial.DBO.RepositorioBaseEmpresarial.ObterInstancia, Mivorio.Empresarial.Entities.Financeiro.Enumeradores.OrigemContabilizacao.NotaFaturamentoCostumizada, Funcoes.ToInteger(ed_Lancamento.Text, 0), Funcoes.ToInteger(ed_Item.Text, 0), Funcoes.ToInteger(ed_NrParcela.Text, 0), LancamentoSaidaOrigem.NotaFaturamento, Nothing, 0)
+                                    Dim contabilizadorTitulo As New Mivorio.Empresarial.Negocios.Financeiro.ContabilizacaoBaixaTituloPorItensServico(Mivorio.Empresarial.DBO.RepositorioBaseEmpresarial.ObterInstancia, Mivorio.Empresarial.Entities.Financeiro.Enumeradores.OrigemContabilizacao.NotaFaturamentoCostumizada, Funcoes.ToInteger(ed_Lancamento.Text, 0), Funcoes.ToInteger(ed_Item.Text, 0), Funcoes.ToInteger(ed_NrParcela.Text, 0), Mivorio.Empresarial.Negocios.Financeiro.LancamentoSaidaOrigem.NotaFaturamento, Nothing, 0)
                                     contabilizadorTitulo.Contabilizar()
                                 End If
                             End If
@@ -793,7 +793,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa
                                     End If
                                 End If
                             Else
-                                Dim contabilizadorTitulo As New Mivorio.Empresarial.Negocios.Financeiro.ContabilizacaoBaixaTituloPorItensServico(Mivorio.Empresarial.DBO.RepositorioBaseEmpresarial.ObterInstancia, Mivorio.Empresarial.Entities.Financeiro.Enumeradores.OrigemContabilizacao.BaixaTitulosAPagar, Funcoes.ToInteger(ed_Lancamento.Text, 0), Funcoes.ToInteger(ed_Item.Text, 0), Funcoes.ToInteger(ed_NrParcela.Text, 0), LancamentoSaidaOrigem.NotaFaturamento, Nothing, 0)
+                                Dim contabilizadorTitulo As New Mivorio.Empresarial.Negocios.Financeiro.ContabilizacaoBaixaTituloPorItensServico(Mivorio.Empresarial.DBO.RepositorioBaseEmpresarial.ObterInstancia, Mivorio.Empresarial.Entities.Financeiro.Enumeradores.OrigemContabilizacao.BaixaTitulosAPagar, Funcoes.ToInteger(ed_Lancamento.Text, 0), Funcoes.ToInteger(ed_Item.Text, 0), Funcoes.ToInteger(ed_NrParcela.Text, 0), Mivorio.Empresarial.Negocios.Financeiro.LancamentoSaidaOrigem.NotaFaturamento, Nothing, 0)
                                 contabilizadorTitulo.Contabilizar()
                             End If
                         End If

@@ -9,6 +9,7 @@ Imports Mivorio.Empresarial.BD
 Imports Mivorio.Empresarial.DBO
 Imports System.Reflection
 Imports Mivorio.Empresarial.Utilitarios
+Imports TabelaContabil = Mivorio.Empresarial.BD.Tabelas.Contabilidade.TabelaContabil
 
 Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa
     Inherits System.Windows.Forms.Form

@@ -32,8 +32,8 @@ Public Class frm_Financeiro_Boletos
         Me.KeyPreview = True
         dgv_Boletos = Grade(Me, "dgv_Boletos")
         Dim Campos = Painel_Campos(Me, 80)
-        Linha(Campos, "Convênio", txt_Convenio, btn_Convenio, lbl_Convenio)
-        Linha(Campos, "", X_Novo, X_ReImpressao)
+        Linha_Tela(Campos, "Convênio", txt_Convenio, btn_Convenio, lbl_Convenio)
+        Linha_Tela(Campos, "", X_Novo, X_ReImpressao)
         Barra_Botoes(Me, btn_Imprimir, New ToolStripSeparator, btn_Sair)
     End Sub
 

@@ -63,7 +63,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
             ' The name is the five-digit agreement number, the month character, the two-digit day
             ' and the extension. For example, agreement 123 on day 5 of October gives
             ' 00123O05.CRM.
-            clsDialogoPadrao.FileName = Format(CDbl(Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "NR_CONVENIO", "TBL_FINANCEIRO_BOLETOS_CONVENIOS", "CD_CONVENIO = " & Cd_Convenio, "", "")), "00000") & Nr_Mes_Ardio & Format(DatePart("d", Now(), , 1), "00") & ".CRM"
+            clsDialogoPadrao.FileName = Format(CDbl(Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "NR_CONVENIO", "TBL_FINANCEIRO_BOLETOS_CONVENIOS", "CD_CONVENIO = " & Cd_Convenio, "", "")), "00000") & Nr_Mes_Ardio & Format(DatePart("d", Now(), , FirstWeekOfYear.Jan1), "00") & ".CRM"
             clsDialogoPadrao.Filter = "Remessa (*.CRM) |*.CRM"
         Else
             ' This is only reached with numeric text. The remittance number becomes the single
@@ -73,7 +73,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                 MsgBox("NÚMERO DE REMESSAS NÃO PODE SER SUPERIOR A 9 (NOVE)!", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, My.Application.Info.Title)
                 Exit Sub
             End If
-            clsDialogoPadrao.FileName = Format(CDbl(Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "NR_CONVENIO", "TBL_FINANCEIRO_BOLETOS_CONVENIOS", "CD_CONVENIO = " & Cd_Convenio, "", "")), "00000") & Nr_Mes_Ardio & Format(DatePart("d", Now(), , 1), "00") & ".RM" & txt_NrArquivo_Remessa.Text
+            clsDialogoPadrao.FileName = Format(CDbl(Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "NR_CONVENIO", "TBL_FINANCEIRO_BOLETOS_CONVENIOS", "CD_CONVENIO = " & Cd_Convenio, "", "")), "00000") & Nr_Mes_Ardio & Format(DatePart("d", Now(), , FirstWeekOfYear.Jan1), "00") & ".RM" & txt_NrArquivo_Remessa.Text
             clsDialogoPadrao.Filter = "Remessa (*.RM" & txt_NrArquivo_Remessa.Text & ") |*.RM" & txt_NrArquivo_Remessa.Text
         End If
 

@@ -91,7 +91,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
         ' "07MA", and the file name becomes "E" + agreement number + ".07MA". MonthName follows
         ' the current culture, so the letter depends on the machine's language, and months with
         ' the same initial get the same letter.
-        Extensao = Format(DatePart(DateInterval.Day, Dt_Servidor_Login), "00") & Mid(MonthName(Month(Dt_Servidor_Login), False), 1, 1).ToUpper & Serie
+        Extensao = Format(DatePart(DateInterval.Day, CDate(Dt_Servidor_Login)), "00") & Mid(MonthName(Month(Dt_Servidor_Login), False), 1, 1).ToUpper & Serie
 
         Banco.Title = "Arquivo Texto"
         Banco.FileName = "E" & cod_Convenio & "." & Extensao

@@ -37,7 +37,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
         Dim str_Nosso_Numero As String = ""
         Dim mb_Desativar_Juros_Multa As Boolean = False
 
-        cd_Convenio = ToLongNew(txt_Convenio.Text)
+        cd_Convenio = txt_Convenio.Text.ToLongNew()
 
         ' The same sequence goes into the file name and into NR_SEQUENCIAL_REMESSA_DAYCOVAL on
         ' every selected installment.

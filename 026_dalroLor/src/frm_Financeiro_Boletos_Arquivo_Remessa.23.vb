@@ -522,7 +522,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                         sw.Write(nMivorio.Tools.Utilidades.Preencher(entidade.NumeroCPFCNPJSemFormatacao, 14, False, False))
                                         ' Street, number and complement are joined with no
                                         ' separator before filling to 40.
-                                        sw.Write(nMivorio.Tools.Utilidades.Preencher(String.Format("{0}{1}{2}", entidade.Endereco.RemoveAcentos(), entidade.NumeroEndereco.RemoveAcentos(), entidade.DescricaoComplemento.RemoveAcentos()), 40, True, True))
+                                        sw.Write(nMivorio.Tools.Utilidades.Preencher(String.Format("{0}{1}{2}", entidade.Endereco.RemoveAcentos(), If(entidade.NumeroEndereco.HasValue, entidade.NumeroEndereco.Value.ToString(), ""), entidade.DescricaoComplemento.RemoveAcentos()), 40, True, True))
                                         sw.Write(nMivorio.Tools.Utilidades.Preencher(entidade.Bairro.RemoveAcentos(), 12, True, True))
                                         sw.Write(nMivorio.Tools.Utilidades.Preencher(entidade.CEP.RemoveAcentos().Replace("-", ""), 8, False, False))
                                         sw.Write(nMivorio.Tools.Utilidades.Preencher(cidade.Descricao.RemoveAcentos(), 15, True, True))

@@ -8,11 +8,12 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Writes a 400-column remittance for bank 237. It consists of a header, one detail line per
+    ''' Writes a 400-column remittance in Bradesco's layout, for bank 237 unless another bank code and
+    ''' name that use the same layout are given for the header. It consists of a header, one detail line per
     ''' row staged in SRE_TMP_FINANCEIRO_BOLETOS_REMESSA for the current user, and a trailer. It
     ''' then raises the agreement's NR_REMESSA and calls Atualiza_Titulos_Gerados.
     ''' </summary>
-    Private Sub Gera_Arquivo_Bradesco()
+    Private Sub Gera_Arquivo_Bradesco(Optional ByVal Nr_Banco As String = "237", Optional ByVal Ds_Banco As String = "BRADESCO")
 
         '_____________________________________________________________________________________
         '
@@ -182,8 +183,8 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                             End If
                         End If
                         '
-                        s_Arquivo.Write("237")
-                        s_Arquivo.Write("BRADESCO       ")
+                        s_Arquivo.Write(Nr_Banco)
+                        s_Arquivo.Write(Ds_Banco.PadRight(15))
                         s_Arquivo.Write(Format(Busca_DataHora_Servidor(1), "ddMMyy"))
                         s_Arquivo.Write(Space(8))
                         s_Arquivo.Write("MX")

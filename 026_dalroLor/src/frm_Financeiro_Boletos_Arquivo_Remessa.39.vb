@@ -468,7 +468,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                 Case 10 'Real
                     Call Gera_Arquivo_Real()
                 Case 11 'Caixa SIGCB
-                    Call Gera_Arquivo_Caixa_SIGCB()
+                    Call Gera_Arquivo_Caixa_240()
                 Case 12 'Mercantil
                     Call Gera_Arquivo_Mercantil()
                 Case 13 'Safra

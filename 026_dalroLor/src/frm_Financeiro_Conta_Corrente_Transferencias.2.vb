@@ -258,7 +258,7 @@ Partial Public Class frm_Financeiro_Conta_Corrente_Transferencias
             ' "{SEL_FINANCEIRO_CONTA_CORRENTE_TRANSFERENCIAS.CD_TRANSFERENCIA} = 152".
             Ds_Formula_Relatorio = "{SEL_FINANCEIRO_CONTA_CORRENTE_TRANSFERENCIAS.CD_TRANSFERENCIA} = " & lbl_Cod.Text
 
-            Call Centra_Relatorio("rel_Financeiro_Transferencias.lay", "DADOS DA TRANSFERENCIA.", "Relatório de Transferência entre Contas", vbNullString, "", 0)
+            Call Centra_Relatorio("rel_Financeiro_Transferencias.lay", "DADOS DA TRANSFERENCIA.", "Relatório de Transferência entre Contas", Nothing, "", 0)
 
         Catch Ex As Exception
             Call Trata_Erros(Ex.Message & vbNewLine & _

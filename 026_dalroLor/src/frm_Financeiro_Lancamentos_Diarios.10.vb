@@ -335,7 +335,7 @@ Partial Public Class frm_Financeiro_Lancamentos_Diarios
     Private Function ObterDescricaoCaixa(codigoCaixa As String) As String
         Dim repositorio As New FinanceiroRepositorio(RepositorioBaseEmpresarial.ObterInstancia())
 
-        Return repositorio.ObterCaixaPessoaSelecionado(codigoCaixa)
+        Return repositorio.ObterCaixaPessoaSelecionado(codigoCaixa).Descricao
     End Function
 
     Private Sub txtCaixa_KeyDown(sender As Object, e As KeyEventArgs) Handles txtCaixa.KeyDown

@@ -198,7 +198,7 @@ Public Class frm_Financeiro_Recibos_Impressao_Coletiva
 
             If e.KeyCode = Variaveis.Cd_InfoTab And e.Shift = 0 Then
                 e.Handled = False
-                Call Informacao_Tabelas(Me, , "SRE_FINANCEIRO_BOLETOS_PARCELAS")
+                Call Informacao_Tabelas(Me, "", "SRE_FINANCEIRO_BOLETOS_PARCELAS")
                 Exit Sub
             End If
 

@@ -112,7 +112,7 @@ Partial Public Class frm_Financeiro_Titulos_APagar
 						End If
 
 
-						Dim Carteira As Finaceiro.Carteira = _contexto.BuscarTodosRegistros(Of Finaceiro.Carteira)(
+						Dim Carteira As Mivorio.Empresarial.Entities.Financeiro.Carteira = _contexto.BuscarTodosRegistros(Of Mivorio.Empresarial.Entities.Financeiro.Carteira)(
 							Function(x) x.Codigo = CDbl(txt_Carteira.Text)).FirstOrDefault()
 						Dim ContaAnaliseCredito As AnaliseCreditoContas = _contexto.BuscarTodosRegistros(Of AnaliseCreditoContas)(
 							Function(x) x.CodigoEntidade = CDbl(txt_Fornecedor.Text) AndAlso

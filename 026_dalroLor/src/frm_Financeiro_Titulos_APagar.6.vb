@@ -54,7 +54,7 @@ Partial Public Class frm_Financeiro_Titulos_APagar
             ' The date is worked out from the source entry. It becomes both DT_EMISSAO and
             ' DT_LANCAMENTO of the copy. The literal is built day-first (dd/MM/yyyy), so the CAST
             ' only gives the right date when the server session reads dates as day-month-year.
-            Dim Dt_Lancamento = New LancamentoServico(Of Mivorio.Empresarial.Entities.Financeiro.TituloPagar)(RepositorioBaseEmpresarial.ObterInstancia, lbl_Cod.Text).RetornarDataEmissaoConformePeriodoContabil()
+            Dim Dt_Lancamento = New LancamentoServico(Of Mivorio.Empresarial.BD.Tabelas.Finaceiro.TituloPagar)(RepositorioBaseEmpresarial.ObterInstancia, lbl_Cod.Text).RetornarDataEmissaoConformePeriodoContabil()
 
             frm_Principal.st_Status.Text = "Aguarde... Copiando Registro."
             Application.DoEvents()

@@ -167,7 +167,7 @@ Partial Public Class frm_Financeiro_Titulos_APagar_Parcelas
                     If contaPadrao IsNot Nothing Then Codigo_conta_corrente_entidade = contaPadrao.Codigo
 
 
-                    Dim carteiraSelecionada = bdAtual.BuscarTodosRegistros(Of Tabelas.Finaceiro.Carteira)(Function(x) x.Codigo = CDbl(frm_Financeiro_Titulos_APagar.txt_Carteira.Text)).FirstOrDefault()
+                    Dim carteiraSelecionada = bdAtual.BuscarTodosRegistros(Of Mivorio.Empresarial.Entities.Financeiro.Carteira)(Function(x) x.Codigo = CDbl(frm_Financeiro_Titulos_APagar.txt_Carteira.Text)).FirstOrDefault()
 
                     While Not Rst_Itens.EOF
 

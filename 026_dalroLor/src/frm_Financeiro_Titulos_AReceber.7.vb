@@ -1,6 +1,7 @@
 Imports Mivorio.Empresarial.DBO
 Imports Mivorio.Empresarial.Entities.Financeiro
 Imports Mivorio.Empresarial.Negocios.Faturamento
+Imports TituloReceber = Mivorio.Empresarial.BD.Tabelas.TituloReceber
 
 Partial Public Class frm_Financeiro_Titulos_AReceber
     Inherits System.Windows.Forms.Form

@@ -181,10 +181,11 @@ Partial Public Class frm_Fracionamento_Saida
                 End If
 
                 Dim CodigoAlmoxarifado =
-                    OterAlmoxarifadoPadraoMaterial(If(IsNumeric(txt_Produto.Text), txt_Produto.Text, Decimal.Zero),
+                    New Mivorio.Empresarial.Repositorio.Materiais.AlmoxarifadoRepositorio(RepositorioBaseEmpresarial.ObterInstancia).OterAlmoxarifadoPadraoMaterial(
+                                                   CInt(If(IsNumeric(txt_Produto.Text), txt_Produto.Text, 0)),
                                                    0,
-                                                   Codigo_Empresa,
-                                                   Codigo_Filial)
+                                                   CInt(Codigo_Empresa),
+                                                   CInt(Codigo_Filial))
 
                 txt_Almoxarifado.Text = ""
                 lbl_Almoxarifado.Text = ""

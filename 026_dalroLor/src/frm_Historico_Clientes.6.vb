@@ -88,7 +88,7 @@ Partial Public Class frm_Historico_Clientes
                     dt.Rows.Add(dr)
                     dgv_Total_Pedidos.DataSource = dt
                     dgv_Total_Pedidos.CurrentCell = Nothing
-                    For Linha = 0 To dgv_Total_Pedidos.Rows.Count - 2
+                    For Linha As Integer = 0 To dgv_Total_Pedidos.Rows.Count - 2
                         dgv_Total_Pedidos.Rows(Linha).Visible = False
                     Next
                     dgv_Total_Pedidos.FirstDisplayedScrollingRowIndex = dgv_Total_Pedidos.RowCount - 1
@@ -290,7 +290,7 @@ Partial Public Class frm_Historico_Clientes
                     dt.Rows.Add(dr)
                     dgv_Total_Requisicao.DataSource = dt
                     dgv_Total_Requisicao.CurrentCell = Nothing
-                    For Linha = 0 To dgv_Total_Requisicao.Rows.Count - 2
+                    For Linha As Integer = 0 To dgv_Total_Requisicao.Rows.Count - 2
                         dgv_Total_Requisicao.Rows(Linha).Visible = False
                     Next
                     dgv_Total_Requisicao.FirstDisplayedScrollingRowIndex = dgv_Total_Requisicao.RowCount - 1

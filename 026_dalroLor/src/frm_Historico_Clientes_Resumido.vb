@@ -28,12 +28,12 @@ Public Class frm_Historico_Clientes_Resumido
         Me.KeyPreview = True
         dgv_Vencidos = Grade(Me, "dgv_Vencidos")
         Dim Campos = Painel_Campos(Me, 200)
-        Linha(Campos, "Cliente", txt_Entidade, lbl_Entidade)
-        Linha(Campos, "Limite de Crédito", lbl_Limite)
-        Linha(Campos, "Saldo a Receber", lbl_Saldo_Receber)
-        Linha(Campos, "Crédito Disponível", lbl_Saldo_Disponivel)
-        Linha(Campos, "Saldo Vencido", lbl_Saldo_Vencido)
-        Linha(Campos, "Risco", lbl_Risco_Venda_Titulos_Vencidos)
+        Linha_Tela(Campos, "Cliente", txt_Entidade, lbl_Entidade)
+        Linha_Tela(Campos, "Limite de Crédito", lbl_Limite)
+        Linha_Tela(Campos, "Saldo a Receber", lbl_Saldo_Receber)
+        Linha_Tela(Campos, "Crédito Disponível", lbl_Saldo_Disponivel)
+        Linha_Tela(Campos, "Saldo Vencido", lbl_Saldo_Vencido)
+        Linha_Tela(Campos, "Risco", lbl_Risco_Venda_Titulos_Vencidos)
         Barra_Botoes(Me, btn_Atualizar, New ToolStripSeparator, btn_Sair)
     End Sub
 

@@ -84,7 +84,7 @@ Partial Public Class frm_Importacao_Financeira
             Alinha_Header()
 
             ' Busca todos os TextBox que estão vazios e ordena pelo TabIndex
-            txt_Foco_Atual = Me.Obter_Controles(Of TextBox)() _
+            txt_Foco_Atual = calviFen.Configuracoes.Configuracao.Obter_Controles(Of TextBox)(Me) _
                         .Where(Function(ctrl) String.IsNullOrEmpty(ctrl.Text)) _
                         .OrderBy(Function(ctrl) ctrl.TabIndex) _
                         .FirstOrDefault()

@@ -28,7 +28,7 @@ Public Class frm_Importar_Arquivos
         Me.KeyPreview = True
         dgv_Arquivos = Grade(Me, "dgv_Arquivos")
         Dim Campos = Painel_Campos(Me, 40)
-        Linha(Campos, "Descrição do Arquivo", txt_Descricao, lbl_Cod)
+        Linha_Tela(Campos, "Descrição do Arquivo", txt_Descricao, lbl_Cod)
         Barra_Botoes(Me, btn_Adicionar, btn_Abrir, btn_Excluir, New ToolStripSeparator, btn_Sair)
     End Sub
 

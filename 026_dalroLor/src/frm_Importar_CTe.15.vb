@@ -171,7 +171,7 @@ Partial Public Class frm_Importar_CTe
             Documentos = New List(Of dalroLor._Importar_CTe.nDocumentos)
 
             For Each document In xmls
-                CTe.Ler_Xml(document)
+                CTe.Ler_Xml(XDocument.Parse(document))
 
                 ' Documents that yield no CTe after parsing are left out of the list.
                 If CTe.CTe IsNot Nothing Then

@@ -107,7 +107,7 @@ Partial Public Class frm_Importar_Lancamentos
     Private Sub txt_Carteira_KeyDown(ByVal sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txt_Carteira.KeyDown
         Try
             ' The lookup key opens the same lookup screen as the button next to the field.
-            If e.KeyCode = Mivorio.Empresarial.DAL.Variaveis.Cd_Campo_Pesq Then
+            If e.KeyCode = Variaveis.Cd_Campo_Pesq Then
                 Call btn_Carteira_Click(sender, e)
             End If
         Catch ex As Exception
@@ -228,7 +228,7 @@ Partial Public Class frm_Importar_Lancamentos
     End Sub
     Private Sub txt_FrPagto_KeyDown(ByVal sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txt_FrPagto.KeyDown
         Try
-            If e.KeyCode = Mivorio.Empresarial.DAL.Variaveis.Cd_Campo_Pesq Then
+            If e.KeyCode = Variaveis.Cd_Campo_Pesq Then
                 Call btn_FrPagto_Click(sender, e)
             End If
         Catch ex As Exception
@@ -325,7 +325,7 @@ Partial Public Class frm_Importar_Lancamentos
 
     Private Sub txt_Vendedor_KeyDown(ByVal sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txt_Vendedor.KeyDown
         Try
-            If e.KeyCode = Mivorio.Empresarial.DAL.Variaveis.Cd_Campo_Pesq Then
+            If e.KeyCode = Variaveis.Cd_Campo_Pesq Then
                 Call btn_Vendedor_Click(sender, e)
             End If
         Catch ex As Exception
@@ -335,9 +335,9 @@ Partial Public Class frm_Importar_Lancamentos
     Private Sub txt_Vendedor_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Vendedor.Validating
         Try
             Dim CN As Recordset
-            ' A field holding DAL.Variaveis.txt_DescCampo skips the lookup and leaves the label
+            ' A field holding Variaveis.txt_DescCampo skips the lookup and leaves the label
             ' and error icon as they were.
-            If txt_Vendedor.Text = DAL.Variaveis.txt_DescCampo Then
+            If txt_Vendedor.Text = Variaveis.txt_DescCampo Then
                 Exit Sub
             End If
             If IsNumeric(txt_Vendedor.Text) = True Then
@@ -399,7 +399,7 @@ Partial Public Class frm_Importar_Lancamentos
     End Sub
     Private Sub txt_CME_KeyDown(ByVal sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txt_CME.KeyDown
         Try
-            If e.KeyCode = Mivorio.Empresarial.DAL.Variaveis.Cd_Campo_Pesq Then
+            If e.KeyCode = Variaveis.Cd_Campo_Pesq Then
                 Call btn_CME_Click(sender, e)
             End If
         Catch ex As Exception
@@ -412,7 +412,7 @@ Partial Public Class frm_Importar_Lancamentos
     Private Sub txt_CME_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_CME.Validating
         Try
             Dim CN As Recordset
-            If txt_CME.Text = DAL.Variaveis.txt_DescCampo Then
+            If txt_CME.Text = Variaveis.txt_DescCampo Then
                 Exit Sub
             End If
             If IsNumeric(txt_CME.Text) = True Then

@@ -11,6 +11,8 @@ Imports nMivorio.Tools
 Imports Mivorio.Empresarial.DBO
 Imports Mivorio.Empresarial.Entities
 Imports Mivorio.Empresarial.Entities.Contabilidade
+Imports PedidoItemNumeroSerie = Mivorio.Empresarial.BD.Tabelas.Faturamento.Pedidos.PedidoItemNumeroSerie
+Imports NotasFaturamentoItemNumeroSerie = Mivorio.Empresarial.Entities.Faturamento.Nota_Fiscal.NotaFiscalItensNumeroSerie
 
 Partial Public Class frm_Importar_Lancamentos
     Inherits System.Windows.Forms.Form

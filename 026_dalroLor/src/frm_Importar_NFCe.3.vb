@@ -167,7 +167,7 @@ Partial Public Class frm_Importar_NFCe
             ' access throws into the Catch.
             Dim codigoCarteiraFornecedor = _contexto.BuscarTodosRegistros(Of Tabelas.NotaCompra)(
                 Function(x) x.Codigo = codigoEntrada).FirstOrDefault().CodigoCarteira
-            GerarParcelasEFinanceiroAutomaticamente(codigoEntrada, codigoFornecedorNota, codigoCarteiraFornecedor)
+            frm_Importar_NFe_NotaFiscal_Entrada.GerarParcelasEFinanceiroAutomaticamente(codigoEntrada, codigoFornecedorNota, codigoCarteiraFornecedor)
 
             If codigoEntrada > 0 Then
                 ConexaoBd.CnBanco.Execute($"EXEC SP_TOTAL_COMPRAS_NOTAFISCAL_ENTRADA @CD_ENTRADA = {codigoEntrada}")

@@ -84,7 +84,7 @@ Partial Public Class frm_Importar_NFCe
                     'Planilha com o Dataset que captura a movimentação da tabela
                     Dim TabelaItensNotaCompra_GradeTributaria As DataSet
 
-                    TabelaItensNotaCompra_GradeTributaria = Get_Grade_Tributaria(Me, "", codigoFornecedor, Codigo_Material, DsUFEntidade)
+                    TabelaItensNotaCompra_GradeTributaria = Get_Grade_Tributaria(Me, "", codigoFornecedor, Codigo_Material, DsUFEntidade, True, 0, 0)
 
                     'Cria e inicializa as variáveis
                     Dim Red_ICMS = "0"
@@ -421,7 +421,7 @@ Partial Public Class frm_Importar_NFCe
     Private Sub AtualizarDadosFornecedorGrid(cnpjRegistrado As String)
         Try
             ' Formatando o CNPJ sem máscara, para buscar na tabela de entidades
-            Dim cnpjFormatadoSemMascara As String = FormatarCpfCnpj(cnpjRegistrado)
+            Dim cnpjFormatadoSemMascara As String = ObterCpfCnpjFormatado(cnpjRegistrado)
 
             ' 1. Buscar o ID do fornecedor recém-criado
             Dim codigoFornecedor As String = ObterFornecedorPorCnpj(cnpjFormatadoSemMascara)

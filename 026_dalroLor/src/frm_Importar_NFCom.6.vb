@@ -132,8 +132,8 @@ Partial Public Class frm_Importar_NFCom
         Dim ordemCompra As String = If(IsNumeric(txt_OBSSped.Text), txt_OBSSped.Text, "NULL")
         Dim framentoCRT As String = If(IsNumeric(txt_Ordem_Compra.Text), txt_Ordem_Compra.Text, "NULL")
         Dim tabelaContabil As String = If(IsNumeric(txtTabelaContabil.Text), txtTabelaContabil.Text, "NULL")
-        Dim observacao As String = $"IMPORTADO XML NFCOM {nfcomModel.Xml.Observacao} {Constantes.QUEBRA_LINHA} 
-            Número do Documento: {nfcomModel.Xml.NumeroDocumento} {Constantes.QUEBRA_LINHA} 
+        Dim observacao As String = $"IMPORTADO XML NFCOM {nfcomModel.Xml.Observacao} {vbNewLine} 
+            Número do Documento: {nfcomModel.Xml.NumeroDocumento} {vbNewLine} 
             Chave NFCom: {nfcomModel.Xml.ChaveAcesso}"
 
         Dim sqlInsert As New StringBuilder()

@@ -12,6 +12,8 @@ Imports Mivorio.Empresarial.Entities.Faturamento.NotaFiscal
 Imports Mivorio.Empresarial.DBO
 Imports Mivorio.Empresarial.Entities.Financeiro
 Imports Mivorio.Empresarial.Financeiro.Faturamento
+Imports TituloReceberParcela = Mivorio.Empresarial.BD.Tabelas.TituloReceberParcela
+Imports TipoPagamento = Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento
 
 Partial Public Class frm_Importar_NFSe
     Inherits System.Windows.Forms.Form

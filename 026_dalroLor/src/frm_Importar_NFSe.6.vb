@@ -7,6 +7,7 @@ Imports Mivorio.Empresarial.Entities.Compras
 Imports Mivorio.Empresarial.Utilitarios
 Imports Mivorio.Empresarial.Utilitarios.Enums.Financeiro.Cadastro
 Imports Mivorio.Empresarial.Utilitarios.Enums.Financeiro.Cadastro.FormaPagamento
+Imports ConfiguracaoFaturamento = Mivorio.Empresarial.Entities.Faturamento.FaturamentoConfiguracao
 
 Partial Public Class frm_Importar_NFSe
     Inherits System.Windows.Forms.Form

@@ -49,7 +49,7 @@ Partial Public Class frm_Importar_NFSe
             Dim codigoLancamentoBaixado = ObterCodigoLancamentoNotaFaturamento(nfse.ChaveNfse)
             ' A null result and an empty result both mean the note has not been billed.
             If Not IsNothing(codigoLancamentoBaixado) AndAlso
-               Not IsNullOrEmpty(codigoLancamentoBaixado, True) Then
+               Not codigoLancamentoBaixado.IsNullOrEmpty(True) Then
                 currentRow.DefaultCellStyle.BackColor = Color.LightSkyBlue
                 currentRow.DefaultCellStyle.ForeColor = Color.DimGray
                 currentRow.Cells("CodigoLancamento").Value = codigoLancamentoBaixado

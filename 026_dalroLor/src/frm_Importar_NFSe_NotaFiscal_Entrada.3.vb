@@ -6,6 +6,7 @@ Imports Mivorio.Empresarial
 Imports Mivorio.Empresarial.BD.Tabelas.Faturamento.Configuracoes
 Imports Mivorio.Empresarial.Repositorio.Faturamento.ItensMaterial
 Imports Mivorio.Empresarial.Utilitarios
+Imports ConfiguracaoFaturamento = Mivorio.Empresarial.Entities.Faturamento.FaturamentoConfiguracao
 
 #End Region
 
@@ -129,7 +130,7 @@ Partial Public Class frm_Importar_NFSe_NotaFiscal_Entrada
     End Sub
 
     Private Function ObterCodigoModuloNfse(ByVal codigoCidade As String) As Integer
-        Return Functions.Funcoes.Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, "CD_MODULO_NFSE_IMPORTACAO", "TBL_ENDERECO_CIDADES",
+        Return Funcoes.Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, "CD_MODULO_NFSE_IMPORTACAO", "TBL_ENDERECO_CIDADES",
                                                     String.Format("CD_CIDADE = {0}", codigoCidade), "", "")
     End Function
 
@@ -157,7 +158,7 @@ Partial Public Class frm_Importar_NFSe_NotaFiscal_Entrada
     End Function
 
     Private Function ObterContaCorrenteUsuario(codigoUsuario As Integer) As String
-        Return Functions.Funcoes.Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, "CD_CONTA_CORRENTE", "TBL_USUARIOS", String.Format("CD_CODUSUARIO = {0}", codigoUsuario), "", "")
+        Return Funcoes.Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, "CD_CONTA_CORRENTE", "TBL_USUARIOS", String.Format("CD_CODUSUARIO = {0}", codigoUsuario), "", "")
     End Function
 
     Private Function ObterDiasFormaPagamento(ByVal codigoFormaPagamento As String) As Recordset
@@ -203,7 +204,7 @@ Partial Public Class frm_Importar_NFSe_NotaFiscal_Entrada
     End Function
 
     Private Function ObterMetodoVencimentoFimSemana(codigoFormaPagamento As String) As String
-        Dim metodoVencimento = Functions.Funcoes.Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, "NR_METODO_TITULOS_VENCIDO_FIM_SEMANA",
+        Dim metodoVencimento = Funcoes.Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, "NR_METODO_TITULOS_VENCIDO_FIM_SEMANA",
                                                                     "TBL_FINANCEIRO_FORMAS_PAGAMENTO", String.Format("CD_FORMA_PAGAMENTO = {0}", codigoFormaPagamento), "", "")
         ' A missing or non-numeric value is returned as "0".
         Return If(Not IsNumeric(metodoVencimento), "0", metodoVencimento)
@@ -222,7 +223,7 @@ Partial Public Class frm_Importar_NFSe_NotaFiscal_Entrada
     End Function
 
     Private Function ObterTipoPagamento(codigoFormaPagamento As String) As Enums.Financeiro.Cadastro.FormaPagamento.ETipoPagamento
-        Return CInt(Functions.Funcoes.Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, "CD_TIPO_PAGAMENTO",
+        Return CInt(Funcoes.Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, "CD_TIPO_PAGAMENTO",
                                                          "TBL_FINANCEIRO_FORMAS_PAGAMENTO", String.Format("CD_FORMA_PAGAMENTO = {0}", codigoFormaPagamento), "", ""))
     End Function
 

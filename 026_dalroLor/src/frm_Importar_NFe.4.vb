@@ -587,7 +587,7 @@ Partial Public Class frm_Importar_NFe
                             End If
 
                             '07/05/2025
-                            If Not produto?.icms?.vICMSDeson.IsNullOrEmpty() Then
+                            If Not String.IsNullOrEmpty(produto?.icms?.vICMSDeson) Then
                                 obj_Importar.ValorIcmsDesonerado = If(
                                 Not IsNothing(produto?.icms?.vICMSDeson),
                                 Convert.ToDecimal(produto?.icms?.vICMSDeson.Replace(".", ",")),
@@ -607,7 +607,7 @@ Partial Public Class frm_Importar_NFe
                 End With
 
                 ' Instalments are matched to this note by reference through NotaPai.
-                Dim Parcelas = From p In uObjNota.Duplicata_Lista Where p.NotaPai = uObjNota Select p
+                Dim Parcelas = From p In uObjNota.Duplicata_Lista Where p.NotaPai Is uObjNota Select p
                 ' Instalment numbers restart at 1 for each note.
                 Dim cMASTER_Parcela As Long = 1
 

@@ -563,7 +563,7 @@ Partial Public Class frm_Importar_NFe_Produtos_Semelhantes
                                                        estoqueFiliais.Materiais.First.Filiais.Count > 0 Then
 
                                                             dgwEstoqueFiliais.Rows.Clear()
-                                                            For Each filial In estoqueFiliais.Materiais.First.Filiais
+                                                            For Each filial As STipo.FilialEstoque In estoqueFiliais.Materiais.First.Filiais
                                                                 dgwEstoqueFiliais.Rows.Add(filial.CodigoFilial,
                                                                                    filial.CodigoErpFilial,
                                                                                    filial.Estoque.ToString("n2"),

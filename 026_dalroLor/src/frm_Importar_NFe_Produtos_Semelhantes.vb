@@ -123,6 +123,7 @@ Partial Public Class frm_Importar_NFe_Produtos_Semelhantes
     Private _alteracoesNaoSalvas As Boolean = False
     Public ativaServico As Boolean = False
     Public isNfce As Boolean = False
+    Public isCte As Boolean = False
     ''' <summary>
     ''' These names are ordinary private fields, not constants, so code in this class can change
     ''' them per instance.

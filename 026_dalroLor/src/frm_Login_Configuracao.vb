@@ -129,7 +129,7 @@ Public Class frm_Login_Configuracao
                 ' When the name matches the connection picked on the login screen, its
                 ' Servidor_Conexao_<name> node is updated in place. Nothing is appended in that
                 ' case.
-                If txt_Conexao.Text = frm_Login.cmb_Conexao.Text Then
+                If txt_Conexao.Text = NomeConexaoSelecionada Then
 
                     Dim Recebe_Arquivo_02 As String = My.Application.Info.DirectoryPath & "\PROAPP.XML"
 
@@ -137,7 +137,7 @@ Public Class frm_Login_Configuracao
                     xmlDoc_02.XmlResolver = Nothing
                     xmlDoc_02.Load(Recebe_Arquivo_02)
 
-                    Dim Recebe_Dados As XmlNode = xmlDoc_02.SelectSingleNode("Servidores_Conexoes_Dados/Servidor_Conexao_" & frm_Login.cmb_Conexao.Text)
+                    Dim Recebe_Dados As XmlNode = xmlDoc_02.SelectSingleNode("Servidores_Conexoes_Dados/Servidor_Conexao_" & NomeConexaoSelecionada)
 
                     If Not Recebe_Dados Is Nothing Then
 
@@ -370,14 +370,14 @@ Public Class frm_Login_Configuracao
                 xmlDoc.XmlResolver = Nothing
                 xmlDoc.Load(Recebe_Arquivo)
 
-                ' Only the entry for the connection currently chosen on frm_Login is loaded. The
+                ' Only the entry for the connection currently chosen at login (NomeConexaoSelecionada) is loaded. The
                 ' ODBC name field takes that combo's text, not a value from the file.
-                Dim Recebe_Dados As XmlNode = xmlDoc.SelectSingleNode("Servidores_Conexoes_Dados/Servidor_Conexao_" & frm_Login.cmb_Conexao.Text)
+                Dim Recebe_Dados As XmlNode = xmlDoc.SelectSingleNode("Servidores_Conexoes_Dados/Servidor_Conexao_" & NomeConexaoSelecionada)
 
                 If Not Recebe_Dados Is Nothing Then
                     Dim I01 As Integer = 0
                     For I01 = 0 To Recebe_Dados.ChildNodes.Count - 1
-                        txt_Conexao.Text = frm_Login.cmb_Conexao.Text
+                        txt_Conexao.Text = NomeConexaoSelecionada
                         txt_IP.Text = Recebe_Dados.ChildNodes.Item(0).InnerText.ToString
                         txt_Database.Text = Recebe_Dados.ChildNodes.Item(1).InnerText.ToString
                         txt_Usuario.Text = Recebe_Dados.ChildNodes.Item(2).InnerText.ToString

@@ -27,11 +27,11 @@ Public Class frm_Logon
         Me.AcceptButton = btn_Entrar
         Me.CancelButton = btn_Cancelar
         Dim Campos = Painel_Campos(Me)
-        Linha(Campos, "Conexão", cmb_Conexao)
-        Linha(Campos, "Usuário", txt_Usuario)
-        Linha(Campos, "Senha", txt_Senha)
-        Linha(Campos, "", btn_Entrar, btn_Cancelar)
-        Linha(Campos, "", lbl_Mensagem)
+        Linha_Tela(Campos, "Conexão", cmb_Conexao)
+        Linha_Tela(Campos, "Usuário", txt_Usuario)
+        Linha_Tela(Campos, "Senha", txt_Senha)
+        Linha_Tela(Campos, "", btn_Entrar, btn_Cancelar)
+        Linha_Tela(Campos, "", lbl_Mensagem)
     End Sub
 
     Private Sub frm_Logon_Load(sender As Object, e As EventArgs) Handles Me.Load

@@ -27,11 +27,11 @@ Public Class frm_Mapas
         Me.ClientSize = New Size(640, 260)
         Me.KeyPreview = True
         Dim Painel = Painel_Campos(Me)
-        Linha(Painel, "Cliente", txt_Cliente, btn_Cliente, lbl_Cliente)
-        Linha(Painel, "Endereço", txt_Endereco, New Label With {.Text = "Nº", .AutoSize = True, .Margin = New Padding(3, 6, 3, 3)}, txt_Numero)
-        Linha(Painel, "Bairro", txt_Bairro)
-        Linha(Painel, "Cidade / UF", txt_Cidade, txt_UF)
-        Linha(Painel, "CEP", txt_CEP)
+        Linha_Tela(Painel, "Cliente", txt_Cliente, btn_Cliente, lbl_Cliente)
+        Linha_Tela(Painel, "Endereço", txt_Endereco, New Label With {.Text = "Nº", .AutoSize = True, .Margin = New Padding(3, 6, 3, 3)}, txt_Numero)
+        Linha_Tela(Painel, "Bairro", txt_Bairro)
+        Linha_Tela(Painel, "Cidade / UF", txt_Cidade, txt_UF)
+        Linha_Tela(Painel, "CEP", txt_CEP)
         Barra_Botoes(Me, btn_Mapa, New ToolStripSeparator, btn_Sair)
     End Sub
 

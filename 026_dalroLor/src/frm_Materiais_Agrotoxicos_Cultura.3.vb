@@ -398,7 +398,7 @@ Partial Public Class frm_Materiais_Agrotoxicos_Cultura
 
         parametros.AdicionarColunaGrid("Código", "CD_ID", False, 80)
         parametros.AdicionarColunaGrid("Modalidade", "DS_MODALIDADE", True, 200, True, True)
-        parametros.AdicionarColunaGrid("Instrução", "DS_INSTRUCAO")
+        parametros.AdicionarColunaGrid("Instrução", "DS_INSTRUCAO", True, 200)
         parametros.AdicionarColunaGrid("Observações", "DS_OBSERVACOES", False, 300, False) 'Adicionado 12/08/2024
         parametros.AdicionarColunaGrid("Ativo", "X_ATIVO", True, 50, False)
 

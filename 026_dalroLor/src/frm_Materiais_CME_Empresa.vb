@@ -1,6 +1,7 @@
 Imports Mivorio.Empresarial.DBO
 Imports Mivorio.Empresarial.Entities.Filial
 Imports Mivorio.Empresarial.Repositorio.FilialRepositorio
+Imports Mivorio.Empresarial.BD.Tabelas
 
 Public Class frm_Materiais_CME_Empresa
     Dim frm_Materiais_CME_Empresa_Itens As New ADODB.Recordset

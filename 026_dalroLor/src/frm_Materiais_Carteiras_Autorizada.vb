@@ -951,7 +951,7 @@ Public Class frm_Materiais_Carteiras_Autorizada
                     ' ValidarFiliaisCarteira builds the query. Otherwise only active portfolios
                     ' (X_ATIVO = 1) are accepted.
                     If validarFiliaisCarteiraPagamento Then
-                        SQL = ValidarFiliaisCarteira(CInt(txt_Carteira.Text))
+                        SQL = ValidarFiliaisCarteira(CInt(txt_Carteira.Text), False, False)
                     Else
                         SQL = "SELECT DS_CARTEIRA FROM DBO.TBL_FINANCEIRO_CARTEIRA WHERE CD_CARTEIRA = " & CInt(txt_Carteira.Text) & " AND X_ATIVO = 1"
                     End If

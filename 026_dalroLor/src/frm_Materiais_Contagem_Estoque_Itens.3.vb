@@ -366,7 +366,7 @@ Partial Public Class frm_Materiais_Contagem_Estoque_Itens
                 End If
             End If
 
-            Call Verifica_Permite_Item_Duplicado(lbl_ID.Text, txt_Produto, "CD_MATERIAL", dgv_Detalhamento)
+            Call Verifica_Permite_Item_Duplicado(lbl_ID.Text, txt_Produto, "CD_MATERIAL", dgv_Detalhamento, False)
 
             ' All field checks run first, so every error is flagged before the save is refused.
             If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) Then

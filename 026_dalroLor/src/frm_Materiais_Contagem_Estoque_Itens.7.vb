@@ -108,7 +108,7 @@ Partial Public Class frm_Materiais_Contagem_Estoque_Itens
                 End If
             End If
 
-            For Linha = 0 To Ds_Dados.Tables(0).Rows.Count - 1
+            For Linha As Integer = 0 To Ds_Dados.Tables(0).Rows.Count - 1
 
                 strNome1 = Ds_Dados.Tables(0).Rows(Linha)("CODIGO_PRODUTO").ToString
                 strNome2 = Ds_Dados.Tables(0).Rows(Linha)("NOME_PRODUTO").ToString

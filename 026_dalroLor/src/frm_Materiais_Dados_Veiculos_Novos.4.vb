@@ -1,5 +1,7 @@
 Imports ADODB
 Imports Mivorio.Empresarial.Repositorio
+Imports Mivorio.Empresarial.DBO
+Imports tbMateriais = Mivorio.Empresarial.BD.Tabelas.Estoque.MaterialDadosVeiculosNovos
 
 Partial Public Class frm_Materiais_Dados_Veiculos_Novos
     Inherits System.Windows.Forms.Form
@@ -140,7 +142,7 @@ Partial Public Class frm_Materiais_Dados_Veiculos_Novos
         Try
             ' Both recordsets are closed before their references are dropped. The value 1 tested
             ' below is adStateOpen.
-            If Tb_DadosAdicionais.State = adStateOpen Then Tb_DadosAdicionais.Close()
+            If Tb_DadosAdicionais.State = ADODB.ObjectStateEnum.adStateOpen Then Tb_DadosAdicionais.Close()
             Tb_DadosAdicionais = Nothing
 
             If TbPermissoes.State = 1 Then TbPermissoes.Close()

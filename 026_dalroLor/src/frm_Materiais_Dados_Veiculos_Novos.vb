@@ -6,6 +6,8 @@ Imports Mivorio.Empresarial.Negocios
 Imports nMivorio.Feed
 Imports Mivorio.Empresarial.Utilitarios
 Imports Mivorio.Empresarial
+Imports Mivorio.Empresarial.DBO
+Imports SysMaterial_Dados_Veiculos_Novos = Mivorio.Empresarial.BD.Tabelas.Estoque.MaterialDadosVeiculosNovos
 
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _

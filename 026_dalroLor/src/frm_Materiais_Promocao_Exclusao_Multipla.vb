@@ -31,9 +31,9 @@ Public Class frm_Materiais_Promocao_Exclusao_Multipla
         dgv_Promocoes = Grade(Me, "dgv_Promocoes")
         dgv_Promocoes.MultiSelect = True
         Dim Campos = Painel_Campos(Me, 120)
-        Linha(Campos, "Campanha / Promoção", txtCampanhaPromocional, btnCampanhaPromocional, lblCampanhaPromocional)
-        Linha(Campos, "Produtos", txt_Produto, btn_Produto, lbl_Produto)
-        Linha(Campos, "Marcas", txt_Marca, btn_Marca, lbl_Marca)
+        Linha_Tela(Campos, "Campanha / Promoção", txtCampanhaPromocional, btnCampanhaPromocional, lblCampanhaPromocional)
+        Linha_Tela(Campos, "Produtos", txt_Produto, btn_Produto, lbl_Produto)
+        Linha_Tela(Campos, "Marcas", txt_Marca, btn_Marca, lbl_Marca)
         Barra_Botoes(Me, btn_Pesquisar, btn_Excluir, New ToolStripSeparator, btn_Sair)
     End Sub
 

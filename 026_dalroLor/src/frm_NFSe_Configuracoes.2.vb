@@ -129,7 +129,7 @@ Partial Public Class frm_NFSe_Configuracoes
 
                 ' The version list has to be filled before FindStringExact runs. If the stored
                 ' version is not in the list, the result is -1 and nothing is selected.
-                If cmbUtilizarApi.SelectedIndex = TipoApiEmissaoNFSE.GovBRApi Then
+                If cmbUtilizarApi.SelectedIndex = ETipoApiNfse.Nacional Then
                     BuscarVersoesIdMinicipioNfse()
                     cmbVersaoNFSe.SelectedIndex = cmbVersaoNFSe.FindStringExact(CStr(TbNFeConfiguracoes.Fields("NR_VERSAO_SOFTWARE_NFSE").Value))
                 ElseIf Not IsDBNull(.Fields("DS_SOFTWARE_NFSE").Value) AndAlso .Fields("DS_SOFTWARE_NFSE").Value = "GOVBR" Then

@@ -84,7 +84,7 @@ Partial Public Class frm_NFe_Configuracoes
 
             frm_Principal.st_Status.Text = "Gravação Concluída com Sucesso."
 
-            If Comando = 0 Then Controla_Botoes([Enum].Tela.Alterar)
+            If Comando = 0 Then Controla_Botoes(4)
 
             ' The code is filled only after Update has inserted the row. From then on lbl_Cod is
             ' numeric, so later saves edit this row and skip the duplicate-branch check.
@@ -139,7 +139,7 @@ Partial Public Class frm_NFe_Configuracoes
             End With
 
             If Me.ActiveControl IsNot Nothing Then txt_DescCampo = Me.ActiveControl.Text
-            Controla_Botoes([Enum].Tela.Alterar)
+            Controla_Botoes(4)
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
@@ -162,7 +162,7 @@ Partial Public Class frm_NFe_Configuracoes
             ' row.
             If Comando = 2 AndAlso TbNFeConfiguracoes.State = 1 Then TbNFeConfiguracoes.Close()
             Type_Cast(Me)
-            Controla_Botoes([Enum].Tela.Novo)
+            Controla_Botoes(1)
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)

@@ -2,7 +2,7 @@ Imports dalroLor.Interface_Servico
 Imports dalroLor.nfe_distribuicao.serv
 Imports System.IO
 Imports System.Xml
-Imports nMivorioZip
+Imports dalroLor.nMivorioZip
 
 ''' <summary>
 ''' Lists the documents the distribution service returns for the branch CNPJ read at load. NFE_Dest

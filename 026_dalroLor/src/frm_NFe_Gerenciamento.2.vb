@@ -120,7 +120,7 @@ Partial Public Class frm_NFe_Gerenciamento
                                Where codigoLancamento > 0
                                Select codigoLancamento).Distinct().ToList()
 
-            Dim codigosCliente = _contexto.BuscarTodosRegistros(Of Entidade)(Function(x) Codigo_Grid.Contains(x.Codigo)).ToList() _
+            Dim codigosCliente = _contexto.BuscarTodosRegistros(Of Mivorio.Empresarial.BD.Tabelas.Entidade)(Function(x) Codigo_Grid.Contains(x.Codigo)).ToList() _
                 .ToDictionary(Function(x) x.Codigo, Function(x) x.Nome)
 
             ' If no entity matches, FirstOrDefault yields an empty pair, so CodigoCliente is 0 and
@@ -156,7 +156,7 @@ Partial Public Class frm_NFe_Gerenciamento
                     ' opens.
                     Variaveis.frm_Chamou = Me.Name
 
-                    Dim registros = _contexto.BuscarTodosRegistros(Of Entidade)(Function(x) x.Codigo = item)
+                    Dim registros = _contexto.BuscarTodosRegistros(Of Mivorio.Empresarial.BD.Tabelas.Entidade)(Function(x) x.Codigo = item)
 
                     clienteIdEmail = If(registros.Any(), registros.First().Email, "")
 

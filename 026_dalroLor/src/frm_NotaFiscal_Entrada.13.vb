@@ -148,7 +148,7 @@ Partial Public Class frm_NotaFiscal_Entrada
 									X_DT_Vencimento = Format(calculo.AddMonths(+1), "yyyy-MM-dd")
 
 							End Select
-							If DataBase = TipoDataImpostoRetido.DataEmissaoNotaFiscal OrElse X_DT_Pagamento = "" Then
+							If DataBase = TipoDataImpostoRetido.EmissaoLancamento OrElse X_DT_Pagamento = "" Then
 								X_DT_Pagamento = X_DT_Emissao
 							End If
 

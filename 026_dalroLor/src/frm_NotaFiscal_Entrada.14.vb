@@ -469,7 +469,7 @@ Partial Public Class frm_NotaFiscal_Entrada
             ' The carrier is validated only for company type 3 and only when a carrier is typed.
             If Nr_Tipo_Empresa = 3 Then
                 If txt_Transportador.Text <> "" Then
-                    Funcoes.ValidarTransportador(lbl_Cod.Text, txt_Fornecedor.Text, Me.Name)
+                    Funcoes.ValidarTransportador(lbl_Cod.Text, txt_Fornecedor.Text, Me.Name, Mivorio.Empresarial.Entities.Exportacoes.Siproquin.[Enum].TipoNota.Entrada)
                 End If
             End If
 

@@ -229,7 +229,7 @@ Partial Public Class frm_NotaFiscal_Entrada
             Return
         End If
 
-        Call AcaoGravar(sender, e)
+        Call Finaliza_Lancamento()
     End Sub
 
     Private Sub ed_Status_GotFocus(sender As System.Object, e As System.EventArgs) Handles ed_Status.GotFocus
@@ -298,9 +298,9 @@ Partial Public Class frm_NotaFiscal_Entrada
             If Funcoes.Busca_Campo_Tabela(MethodBase.GetCurrentMethod().Name, Name, "X_FATURA_AVULSA", "TBL_COMPRAS_NOTAFISCAL_ENTRADA", "CD_ENTRADA = " & CLng(txt_Codigo.Text), "", "") = True Then
                 ' Both branches set CD_STATUS to 5. A standalone invoice (X_FATURA_AVULSA) is also
                 ' made inactive with X_ATIVO = 0.
-                Executar_SQL_Locao("UPDATE TBL_COMPRAS_NOTAFISCAL_ENTRADA SET CD_STATUS = 5, X_ATIVO = 0 WHERE CD_ENTRADA = " & CLng(txt_Codigo.Text), MethodBase.GetCurrentMethod().Name, Name, 0, False, Nothing, False)
+                ConexaoBd.CnBanco.Execute("UPDATE TBL_COMPRAS_NOTAFISCAL_ENTRADA SET CD_STATUS = 5, X_ATIVO = 0 WHERE CD_ENTRADA = " & CLng(txt_Codigo.Text))
             Else
-                Executar_SQL_Locao("UPDATE TBL_COMPRAS_NOTAFISCAL_ENTRADA SET CD_STATUS = 5 WHERE CD_ENTRADA = " & CLng(txt_Codigo.Text), MethodBase.GetCurrentMethod().Name, Name, 0, False, Nothing, False)
+                ConexaoBd.CnBanco.Execute("UPDATE TBL_COMPRAS_NOTAFISCAL_ENTRADA SET CD_STATUS = 5 WHERE CD_ENTRADA = " & CLng(txt_Codigo.Text))
             End If
             ' The database status changes first, then the ISS cancellation, the cancellation
             ' transmission and the linked purchase orders, in that order. The reload comes last so
@@ -309,7 +309,7 @@ Partial Public Class frm_NotaFiscal_Entrada
 
             Await TransmitirCancelamentosSiga()
             CancelaOrdensCompraVinculadas()
-            Carrega_Dados_Locacao()
+            Codigo_Pesquisado = CLng(txt_Codigo.Text) : Localizar()
         End If
     End Sub
 

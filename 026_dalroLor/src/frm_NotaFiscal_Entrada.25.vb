@@ -128,7 +128,7 @@ Partial Public Class frm_NotaFiscal_Entrada
                         MsgBox("Nenhum Registro Localizado!" & vbNewLine & "O Código Digitado é Utilizado Apenas para Pesquisa.", vbInformation + vbOKOnly, My.Application.Info.Title)
                         If txt_Codigo.Enabled = True Then txt_Codigo.Focus()
                         txt_Codigo.Text = ""
-                        Call Novo(Cd_Filial_Padrao_Variavel)
+                        Call Novo(0)
                     End If
 
                     .Close()

@@ -252,7 +252,7 @@ Partial Public Class frm_NotaFiscal_Entrada_Itens
             ConexaoBd.CnBanco.Execute("SP_CALCULA_IMPOSTOS_COMPRAS_NOTA_ENTRADA " & Cd_Entrada & "," & ed_Item.Text & "," & txt_CME.Text & "," & txt_Produto.Text)
             Regra_Calculo_Impostos(Me, ed_Entrada.Text, ed_Item.Text, 0, False)
 
-            Dim Entidades As EntidadeFilial = _entidadeServico.BuscarEntidadeFilial(Codigo_Filial, Codigo_Empresa)
+            Dim Entidades = _entidadeServico.BuscarEntidadeFilial(Codigo_Filial, Codigo_Empresa)
             Dim IdEntidade As Integer = Entidades.Codigo
             _reformaTributariaServico.CalcularImpostos("TBL_COMPRAS_NOTAFISCAL_ENTRADA_ITENS",
                                                 ed_Entrada.Text,

@@ -113,7 +113,7 @@ Partial Public Class frm_Notas_Faturamento
 
                         Cod_OS = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "CD_ORDEM", "TBL_ORDEM_SERVICO", "CD_ORDEM = " & Tb_Pendencias.Fields("CD_ORDEM_SERVICO").Value, "", "")
 
-                        Dim cdStatusOS As Integer = _statusOrdemServico.BuscaStatusCanceladoOrdemServico().Codigo
+                        Dim cdStatusOS As Integer = _statusOrdemServico.BuscarStatusCancelado().Codigo
 
                         If IsNumeric(Cod_OS) AndAlso cdStatusOS > 0 Then
 

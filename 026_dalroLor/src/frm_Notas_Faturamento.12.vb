@@ -266,7 +266,7 @@ Partial Public Class frm_Notas_Faturamento
             Rst = Nothing
 
             ' Payments are copied after the totals have been recalculated for the new invoice.
-            Call New PagamentoLancamentoServico(CType(1, OrigemPagamento), CType(4, Enumeradores.TipoPagamento), CInt(txt_Codigo.Text)).CopiarPagamentos(CType(1, OrigemPagamento), CInt(Codigo_Pesquisado), False)
+            Call New PagamentoLancamentoServico(CType(1, OrigemPagamento), CType(4, Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento), CInt(txt_Codigo.Text)).CopiarPagamentos(CType(1, OrigemPagamento), CInt(Codigo_Pesquisado), False)
             Rst = Nothing
 
             Rst = New ADODB.Recordset

@@ -173,7 +173,7 @@ Partial Public Class frm_Notas_Faturamento
 
             ' A new service is created on each call, bound to this invoice code as a sale-of-goods
             ' payment.
-            _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.Faturamento, Enumeradores.TipoPagamento.Receber, Convert.ToInt32(txt_Codigo.Text))
+            _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.Faturamento, Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento.Receber, Convert.ToInt32(txt_Codigo.Text))
 
             _lancamentoServico.ExcluirTodosPagamentos()
 

@@ -62,7 +62,7 @@ Partial Public Class frm_Notas_Faturamento
             ' SIMPLISS and AGILI BLUE - CORE go ahead without a certificate name. The others look
             ' it up once and keep it in Variaveis.Ds_Nome_Certificado, so later calls skip the
             ' lookup. An empty result ends with False.
-            If Not Funcoes.Contains(Ds_Software_NFSE, "SIMPLISS", "AGILI BLUE - CORE") Then
+            If Not Funcoes.Contains(Ds_Software_NFSE, {"SIMPLISS", "AGILI BLUE - CORE"}) Then
                 If Variaveis.Ds_Nome_Certificado.Trim.Equals("") Then
                     Variaveis.Ds_Nome_Certificado = NFSE.Busca_Nome_X509
                     If Variaveis.Ds_Nome_Certificado.Trim.Equals("") Then

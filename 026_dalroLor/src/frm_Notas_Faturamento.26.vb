@@ -136,7 +136,7 @@ Partial Public Class frm_Notas_Faturamento
             Dim MaterialArmamento = _bancoContexto.ExecutarComando(Of Material)(ObterSqlValidacaoMunicao(codigoLancamento)).First
             Dim armamentos = _bancoContexto.ExecutarComando(Of RegistroArmamento)(ObterSqlRegistroArmamaentos(codigoLancamento, MaterialArmamento.CodigoControleArmamento)).ToList
 
-            For Each Armamento In armamentos
+            For Each Armamento As RegistroArmamento In armamentos
                 ' A registration whose registration image is WMF is left out entirely, so its
                 ' identification document image is not converted either.
                 If Not UtilitarioImagem.IsWMFImage(Armamento.ImgRegistro) Then 'Incluído o tratamento, estava dando erro em imagens .wmf
@@ -146,7 +146,7 @@ Partial Public Class frm_Notas_Faturamento
 
             ' Each stored image is loaded, copied into a Bitmap and written back through
             ' GravarImagens into the named column.
-            For Each Armamento In listRegistroArmamento
+            For Each Armamento As RegistroArmamento In listRegistroArmamento
                 Dim Img As Image = Nothing
                 If Not Armamento.ImgDocumentoIdentificacao Is Nothing Then
                     Using ms = New MemoryStream(Armamento.ImgDocumentoIdentificacao)

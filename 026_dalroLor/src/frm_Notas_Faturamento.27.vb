@@ -223,18 +223,18 @@ Partial Public Class frm_Notas_Faturamento
                     frm_Principal.st_Status.Text = "Aguarde... Transmitindo Nf."
 
                     Select Case _configuracaoNfse.UtilizaApi
-                        Case TipoNfseApiVersion.NotaFiscalServico_V1, TipoNfseApiVersion.NotaFiscalServico_V3
+                        Case ETipoApiNfse.Mivorio, ETipoApiNfse.Nacional
                             Dim servico = New Mivorio.Empresarial.Negocios.Faturamento.NfseIntegracaoServico(RepositorioBaseEmpresarial.ObterInstancia, Variaveis.Codigo_Empresa, Variaveis.Codigo_Filial, ObterCertificado())
                             servico.EmitirComConsulta(txt_Codigo.Text)
-                        Case TipoNfseApiVersion.NotaFacil
+                        Case ETipoApiNfse.NotaFacil
                             Dim servico = New Mivorio.Empresarial.Negocios.Integracoes.NotaFacil.NotaFiscalEmissaoServico(RepositorioBaseEmpresarial.ObterInstancia, Variaveis.Codigo_Empresa, Variaveis.Codigo_Filial, _configuracaoNfse)
                             servico.CadastrarNotaFiscal(txt_Codigo.Text)
                             servico.EmitirNotaFiscal(txt_Codigo.Text)
-                        Case TipoNfseApiVersion.TecnoSpeed
+                        Case ETipoApiNfse.TecnoSpeed
                             Dim servico = New Mivorio.Empresarial.Negocios.Integracoes.TecnoSpeed.TecnoSpeedServico(RepositorioBaseEmpresarial.ObterInstancia, Variaveis.Codigo_Empresa, Variaveis.Codigo_Filial, IoC.Kernel.Get(Of BancoContexto)())
                             servico.CriarTecnoSpeedTomadorRequisicoes().CadastrarTomador(CInt(txt_Cliente.Text))
                             servico.CriarTecnoSpeedNfseRequisicoes().EmitirNotaFiscal(txt_Codigo.Text, False)
-                        Case TipoNfseApiVersion.TalsaRo
+                        Case ETipoApiNfse.DocFiscais
                             Dim servico = New Mivorio.Empresarial.Negocios.Integracoes.TalsaRo.TalsaRoServico(Variaveis.Codigo_Empresa, Variaveis.Codigo_Filial)
                             Await servico.EmitirNotaServico(txt_Codigo.Text, False)
                     End Select
@@ -1198,7 +1198,7 @@ Partial Public Class frm_Notas_Faturamento
                 End If
             End If
 
-        Catch ex As ApiNotaFacilExcecao
+        Catch ex As Mivorio.Empresarial.Negocios.Integracoes.NotaFacil.ApiNotaFacilExcecao
             MsgBox(ex.Message.Replace("&nbsp;&nbsp;&nbsp;&nbsp;", String.Format("{0}", vbNewLine)), MsgBoxStyle.Exclamation, My.Application.Info.Title)
             Dim repositorioFaturamento = New NfseRepositorio(RepositorioBaseEmpresarial.ObterInstancia)
             repositorioFaturamento.AtualizarStatusNota(lbl_Cod.Text, Variaveis.Codigo_Empresa, Variaveis.Codigo_Filial, 1)

@@ -48,13 +48,13 @@ Partial Public Class frm_Notas_Faturamento
 
                 Exit Sub
 
-            ElseIf lbl_RPS.ToString.IndexOf("LOTE NFS-e NÃO PROCESSADO") >= 0 AndAlso _configuracaoNfse.UtilizaApi <> Enums.EUtilizaApiNfse.ISSOnlineApi Then
+            ElseIf lbl_RPS.ToString.IndexOf("LOTE NFS-e NÃO PROCESSADO") >= 0 AndAlso _configuracaoNfse.UtilizaApi <> Enums.Faturamento.ETipoApiNfse.ISSOnlineApi Then
 
                 MsgBox("LOTE NFS-e NÃO PROCESSADO." & vbNewLine & "IMPOSSÍVEL IMPRIMIR RPS!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
 
                 Exit Sub
 
-            ElseIf lbl_RPS.ToString.IndexOf("LOTE NFS-e NÃO PROCESSADO") >= 0 AndAlso _configuracaoNfse.UtilizaApi = Enums.EUtilizaApiNfse.ISSOnlineApi Then
+            ElseIf lbl_RPS.ToString.IndexOf("LOTE NFS-e NÃO PROCESSADO") >= 0 AndAlso _configuracaoNfse.UtilizaApi = Enums.Faturamento.ETipoApiNfse.ISSOnlineApi Then
 
                 MsgBox("O LOTE NFS-e FOI RECEBIDO MAS AINDA NÃO FOI PROCESSADO. AGUARDE UM MOMENTO E FAÇA UMA CONSULTA DE SITUAÇÃO!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
 
@@ -132,7 +132,7 @@ Partial Public Class frm_Notas_Faturamento
                 Ds_Formula_Relatorio = "{SRE_NOTAS_FATURAMENTO.CD_LANCAMENTO} = " & lbl_Cod.Text
 
                 'Verifica Qual Solução de NFS-e está sendo Utilizado.
-                If _configuracaoNfse?.UtilizaApi = Enums.EUtilizaApiNfse.DocFiscais Then
+                If _configuracaoNfse?.UtilizaApi = Enums.Faturamento.ETipoApiNfse.DocFiscais Then
                     Dim urlNfse = _faturamentoRepositorio.ObterNotaFiscal(txt_Codigo.Text)?.LinkNfse
                     If Not String.IsNullOrEmpty(urlNfse) Then
                         _visualizacaoWebServico.VisualizarNFSeDocFiscais(_bancoContexto.ObterNovaConexao(), lbl_Cod.Text, txt_Cliente.Text, urlNfse, True)
@@ -204,7 +204,7 @@ Partial Public Class frm_Notas_Faturamento
                     ' LoteRpsPsNet, and the provider is not one of the three listed. The chosen
                     ' name is kept in Ds_Nome_Certificado, so later prints skip the lookup. If the
                     ' user ends up with no certificate, printing stops without a message.
-                    If Not Funcoes.Contains(Ds_Software_NFSE, {"SIGISS", "SIMPLISS", "AGILI BLUE - CORE"}) AndAlso Not IsNothing(_configuracaoNfse) AndAlso _configuracaoNfse.UtilizaApi <> Enums.EUtilizaApiNfse.LoteRpsPsNet Then
+                    If Not Funcoes.Contains(Ds_Software_NFSE, {"SIGISS", "SIMPLISS", "AGILI BLUE - CORE"}) AndAlso Not IsNothing(_configuracaoNfse) AndAlso _configuracaoNfse.UtilizaApi <> Enums.Faturamento.ETipoApiNfse.LoteRpsPsNet Then
                         If Trim(Ds_Nome_Certificado) = "" Then
                             Ds_Nome_Certificado = objnFe.Busca_Nome_X509
 
@@ -367,7 +367,7 @@ Partial Public Class frm_Notas_Faturamento
                             ' example, a URL ending in "=" plus code "9F3A" gives "...=9F3A". A
                             ' blank code falls back to the protocol number.
                             Dim configuracao = _nfseRepositorio.BuscarConfiguracao(Codigo_Empresa, Codigo_Filial)
-                            If configuracao.UtilizaApi <> Enums.EUtilizaApiNfse.Nenhum Then
+                            If configuracao.UtilizaApi <> Enums.Faturamento.ETipoApiNfse.Nao Then
                                 linkWebService = _filialRepositorio.ObterUrlWebServiceFilial(Codigo_Empresa, Codigo_Filial)
 
                                 If Not String.IsNullOrEmpty(linkWebService) Then

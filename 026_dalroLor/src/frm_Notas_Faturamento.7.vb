@@ -689,7 +689,7 @@ Partial Public Class frm_Notas_Faturamento
             'VERIFICAR REGRA
             Verifica_Regra_Impostos(Me, TbNotaFaturamento.Fields("CD_LANCAMENTO").Value, 1)
 
-            Dim lancamentoImpostoServico As New LancamentoImpostoServico(PIS)
+            Dim lancamentoImpostoServico As New LancamentoImpostoServico(Mivorio.Empresarial.Enumerador.TipoLancamentoImpostoServico.NotaFiscal)
 
             lancamentoImpostoServico.GerarBaseCalculoImpostosServicos(LongValue(TbNotaFaturamento.Fields("CD_LANCAMENTO"), 0))
 
@@ -728,7 +728,7 @@ Partial Public Class frm_Notas_Faturamento
                 If txt_Transportador.Text <> "" Then
                     ' For company type 3, the transporter check runs after the reload, against the
                     ' saved code.
-                    ValidarTransportador(lbl_Cod.Text, txt_Cliente.Text, Me.Name, TipoNota.Saida)
+                    ValidarTransportador(lbl_Cod.Text, txt_Cliente.Text, Me.Name, Mivorio.Empresarial.Entities.Exportacoes.Siproquin.[Enum].TipoNota.Saida)
                 End If
             End If
 

@@ -55,7 +55,7 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
 
             End If
 
-            For Each linha In listaNotasSelecionadasEnviar
+            For Each linha As DataGridViewRow In listaNotasSelecionadasEnviar
 
                 Dim notasAEnviar As New List(Of DataGridViewRow)
 
@@ -186,7 +186,7 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
 
     Private Sub MarcarTransmitir(ByVal notasAEnviar As List(Of DataGridViewRow))
 
-        For Each linha In notasAEnviar
+        For Each linha As DataGridViewRow In notasAEnviar
             linha.Cells("X_TRANSMITIR").Value = True
         Next
 
@@ -194,7 +194,7 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
 
     Private Sub DesmarcarTransmitir(ByVal notaAEnviar As DataGridViewRow, ByVal notasAEnviar As List(Of DataGridViewRow))
 
-        For Each linha In notasAEnviar
+        For Each linha As DataGridViewRow In notasAEnviar
             ' Rows are matched by grid Index, so the row being sent keeps its tick.
             If linha.Index <> notaAEnviar.Index Then
                 linha.Cells("X_TRANSMITIR").Value = False

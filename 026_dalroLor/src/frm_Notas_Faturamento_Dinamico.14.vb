@@ -44,7 +44,7 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
 
             Exit Sub
 
-        ElseIf utilizaApi = eUtilizaApiNotaFiscalServico.TecnoSpeed Then
+        ElseIf utilizaApi = Mivorio.Empresarial.Utilitarios.Enums.Faturamento.ETipoApiNfse.TecnoSpeed Then
             Try
                 Call New TecnoSpeedServico(RepositorioBaseEmpresarial.ObterInstancia,
                                            Variaveis.Codigo_Empresa,
@@ -60,7 +60,7 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
 
             Exit Sub
 
-        ElseIf utilizaApi = eUtilizaApiNotaFiscalServico.MivorioDocumentosFiscais Then
+        ElseIf utilizaApi = Mivorio.Empresarial.Utilitarios.Enums.Faturamento.ETipoApiNfse.DocFiscais Then
             Try
                 ' An Async Sub cannot be awaited, so control goes back to the caller at this
                 ' Await, before the query ends. Exceptions from the query are caught here and
@@ -113,7 +113,7 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
         ' Vendors in this list are queried without a certificate name. For the others, the name is
         ' cached in Variaveis and searched for only while it is blank. If the search also finds
         ' nothing, the method ends without recording a failure.
-        If Contains(Ds_Software_NFSE, "SIGISS", "SIMPLISS", "AGILI BLUE - CORE") = False Then
+        If Funcoes.Contains(Ds_Software_NFSE, {"SIGISS", "SIMPLISS", "AGILI BLUE - CORE"}) = False Then
 
             If Trim(Variaveis.Ds_Nome_Certificado) = "" Then
 

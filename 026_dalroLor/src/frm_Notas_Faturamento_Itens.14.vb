@@ -18,6 +18,7 @@ Imports Mivorio.Empresarial.Repositorio.FilialRepositorio
 Imports Mivorio.Empresarial.Repositorio.Faturamentos
 Imports Mivorio.Empresarial.Utilitarios.Enums
 Imports Mivorio.Empresarial.Utilitarios.Enums.Faturamento
+Imports Mivorio.Empresarial.BD.Tabelas
 
 Partial Public Class frm_Notas_Faturamento_Itens
     Inherits System.Windows.Forms.Form
@@ -365,7 +366,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
     End Sub
 
     Private Sub txt_Produto_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
-        ComFocus(Me, txt_Produto, "Código do Produto.", Numeros)
+        ComFocus(Me, txt_Produto, "Código do Produto.", 0)
     End Sub
 
     Private Sub txt_Produto_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)

@@ -119,7 +119,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
 
     Private Sub ValidarCamposEstornoCredito()
         If Not String.IsNullOrWhiteSpace(txt_CME.Text) Then
-            Dim qdCme = _bancoContexto.BuscarTodosRegistros(Of Contabilidade.Cme)(Function(x) CDbl(x.CodigoCme) = CDbl(txt_CME.Text)) _
+            Dim qdCme = _bancoContexto.BuscarTodosRegistros(Of Mivorio.Empresarial.BD.Tabelas.Contabilidade.Cme)(Function(x) CDbl(x.CodigoCme) = CDbl(txt_CME.Text)) _
                 .Select(Function(x) x.CodigoClassificacaoTributariaIbsCbs)
 
             Dim qsClassificacaoTributaria = _bancoContexto.BuscarTodosRegistros(Of Contabilidade.ClassificacaoTributariaCstIbCb)(Function(x) True)

@@ -398,7 +398,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
                                 ' The armament panel shows only when the product has armament
                                 ' control. With an empty product the panel keeps its current
                                 ' visibility.
-                                Me.pnlArmamento.Visible = Me._buscarRegistroArmamento.BuscarControleArmamento(Me.txt_Produto.Text) = eMivorioSimNao.Sim
+                                Me.pnlArmamento.Visible = Me._buscarRegistroArmamento.BuscarControleArmamento(Me.txt_Produto.Text) = Mivorio.Empresarial.BD.Enumeradores.ControleArmamento.Controlado
                             End If
 
                             _loteServico.ValidarHabilitacaoLoteMaterial(Me.txt_Produto.Text, CType(Me.lkb_Lote, Label), Me.txt_Lote, Me.lbl_Lote, Me.btn_Lote, False)

@@ -10,9 +10,7 @@ Imports Mivorio.Empresarial.Entities.Usuarios
 Imports Mivorio.Empresarial.Repositorio
 Imports Mivorio.Empresarial.Utilitarios.Enums.Faturamento
 Imports Mivorio.Empresarial.Utilitarios.Extensions
-Imports Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Mivorio.NFSE
 Imports Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Resources.Class
-Imports Mivorio.PequenasEmpresas.DocumentosEletronicos._XMLBase.Mivorio
 
 Partial Public Class frm_Notas_Faturamento_NFSe
     Inherits System.Windows.Forms.Form
@@ -99,7 +97,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
                 ' Formata_Campos runs before Zerar_Desconto_Cabecalho_Item, so the item discounts
                 ' are reset from the formatted value.
                 Call Formata_Campos()
-                Call Funcoes.Zerar_Desconto_Cabecalho_Item(txt_VlDesconto.Text, Vl_Desconto_Itens, lbl_Cod.Text)
+                Call Funcoes.Zerar_Desconto_Cabecalho_Item(txt_VlDesconto.Text, Vl_Desconto_Itens, lbl_Cod.Text, 0)
             End If
         Catch ex As Exception
             Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodInfo.GetCurrentMethod.Name, Me.Name)
@@ -327,9 +325,9 @@ Partial Public Class frm_Notas_Faturamento_NFSe
             If X_Somente_Gerar_Dados Then
 
                 Dim valorDesconto As Double = 0
-                If txt_VlDesconto.Text <> "" Then valorDesconto = Valor_Decimal(txt_VlDesconto.Text)
+                If txt_VlDesconto.Text <> "" Then valorDesconto = ToDecimal(txt_VlDesconto.Text)
 
-                conexaoDoc.Documento = GetDadosDocumento(filial, notaFaturamento.Serie, txt_Nota.Text,
+                conexaoDoc.Documento = GetDadosDocumento(filial, notaFaturamento.Serie, ed_Documento.Text,
                                                         notaFaturamento.DataEntradaSaida, dadosTomador, valorDesconto,
                                                          dsEndereco, dsNumero, dsComplemento)
                 conexaoDoc.GetDadosServicos(Variaveis.Codigo_Empresa, Variaveis.Codigo_Filial, lbl_Cod.Text)
@@ -350,15 +348,15 @@ Partial Public Class frm_Notas_Faturamento_NFSe
                     rpsSerie = "A"
 
                     conexaoDoc.Documento = GetDadosDocumentoItaqua(filial, rpsModelo, rpsSerie, notaFaturamento.DataEntradaSaida,
-                                                           dadosTomador, IIf(txt_VlDesconto.Text <> "", Valor_Decimal(txt_VlDesconto.Text), 0),
+                                                           dadosTomador, IIf(txt_VlDesconto.Text <> "", ToDecimal(txt_VlDesconto.Text), 0),
                                                          dsEndereco, dsNumero, dsComplemento)
                 Else
                     conexaoDoc.Documento = GetDadosDocumento(filial,
                                                             notaFaturamento.Serie,
-                                                             txt_Nota.Text,
+                                                             ed_Documento.Text,
                                                              notaFaturamento.DataEntradaSaida,
                                                              dadosTomador,
-                                                             IIf(txt_VlDesconto.Text <> "", Valor_Decimal(txt_VlDesconto.Text), 0),
+                                                             IIf(txt_VlDesconto.Text <> "", ToDecimal(txt_VlDesconto.Text), 0),
                                                              dsEndereco, dsNumero, dsComplemento)
                 End If
 

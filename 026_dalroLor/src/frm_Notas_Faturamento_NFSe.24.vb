@@ -441,7 +441,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
 
         ' Only the TecnoSpeed emitter can download the XML. For any other emitter this menu item
         ' does nothing.
-        If _configuracaoNfse.UtilizaApi = EmissorNfse.TecnoSpeed Then
+        If _configuracaoNfse.UtilizaApi = Utilitarios.Enums.Faturamento.ETipoApiNfse.TecnoSpeed Then
 
             If PermiteDownaloadArquivosTecnoSpeed() Then
 

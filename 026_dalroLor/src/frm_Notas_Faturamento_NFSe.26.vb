@@ -247,7 +247,7 @@ EXECUTA_AUTORIZA_CREDITO_2:
 
                 ' A configured API replaces the whole XML pipeline. Every API branch, and any
                 ' API value with no case below, jumps straight to the finance update.
-                If IsNothing(_configuracaoNfse) OrElse _configuracaoNfse.UtilizaApi = TipoIntegracaoApi.Nenhum Then GoTo UtilizarOutroModulo
+                If IsNothing(_configuracaoNfse) OrElse _configuracaoNfse.UtilizaApi = Mivorio.Empresarial.Utilitarios.Enums.Faturamento.ETipoApiNfse.Nao Then GoTo UtilizarOutroModulo
 
                 frm_Principal.st_Status.Text = "Aguarde... Transmitindo Nfse."
 

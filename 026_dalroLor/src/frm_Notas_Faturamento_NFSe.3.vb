@@ -342,7 +342,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
             AtualizarDadosComboBox(cmb_TipoNotaFinalidade, codigoFinalidadeNaoNulo.ObterTiposFinalidades(), _codigoTipoFinalidadeNFSe, True, False, 2)
 
             ' The description is empty when there is no purpose.
-            lbl_FinalidadeNFSeDescricao.Text = If(_codigoFinalidade?.GetDescription, "")
+            lbl_FinalidadeNFSeDescricao.Text = If(_codigoFinalidade?.BuscarDescricaoEnumerador, "")
             ' With one item or none there is nothing to choose, so the panel is hidden.
             pnl_TipoNotaFinalidade.Visible = cmb_TipoNotaFinalidade.Items.Count > 1
         Catch ex As Exception

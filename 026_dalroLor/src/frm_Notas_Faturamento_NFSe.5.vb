@@ -377,7 +377,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
                         configuracao = IoC.Kernel.Get(Of BancoContexto)().BuscarTodosRegistros(Of ConfiguracaoNfse)(Function(x) x.CodigoFilial = Codigo_Filial).FirstOrDefault()
 
                         If Not configuracao Is Nothing Then
-                            If configuracao.Ambiente = AmbienteNfse.Producao Then
+                            If configuracao.Ambiente = Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Enums.Ambiente.Producao Then
                                 urlCnpj = urlProd
                                 System.Diagnostics.Process.Start($"{urlCnpj}{ultimaParteLinkImpressao}")
                             Else

@@ -289,7 +289,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
 
                 ' The tax base must be generated before the header totals are calculated.
                 Dim lancamentoImposto = New LancamentoImpostoServico(TipoLancamentoImpostoServico.NotaFiscal)
-                lancamentoImposto.GerarBaseCalculoImpostosServicos(CInt(TbNotaFaturamento.Fields("CD_LANCAMENTO").LongValue(0)))
+                lancamentoImposto.GerarBaseCalculoImpostosServicos(CInt(LongValue(TbNotaFaturamento.Fields("CD_LANCAMENTO"), 0)))
 
                 ' The header totals are calculated after the tax base is generated above.
                 _reformaTributariaServico.CalcularTotaisCabecalho("TBL_NOTAS_FATURAMENTO", TbNotaFaturamento.Fields("CD_LANCAMENTO").Value, txt_Cliente.Text)

@@ -237,8 +237,8 @@ Partial Public Class frm_Notas_Faturamento_NFSe
         If Not IsNumeric(lbl_Cod.Text) Then Exit Sub
         If Not IsNumeric(txt_Cliente.Text) Then Exit Sub
 
-        Dim entidade As Entidade
-        entidade = _contexto.BuscarUmRegistro(Of Entidade)(Function(x) x.Codigo = txt_Cliente.Text)
+        Dim entidade As Mivorio.Empresarial.BD.Tabelas.Entidade
+        entidade = _contexto.BuscarUmRegistro(Of Mivorio.Empresarial.BD.Tabelas.Entidade)(Function(x) x.Codigo = txt_Cliente.Text)
         If entidade Is Nothing Then Exit Sub
 
         Dim notafiscalServico As NotaFiscal

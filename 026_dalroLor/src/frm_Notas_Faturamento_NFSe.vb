@@ -6,6 +6,7 @@ Imports Mivorio.Empresarial.Entities
 Imports Mivorio.Empresarial.Entities.Faturamento
 Imports Mivorio.Empresarial.Negocios.ReformaTributaria
 Imports Mivorio.Empresarial.Servico.DocumentosEdoc
+Imports FormaPagamento = Mivorio.Empresarial.BD.Tabelas.FormaPagamento
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frm_Notas_Faturamento_NFSe

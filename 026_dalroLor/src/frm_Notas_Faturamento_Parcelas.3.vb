@@ -40,11 +40,11 @@ Partial Public Class frm_Notas_Faturamento_Parcelas
     End Sub
     ''' <summary>
     ''' Prints the duplicate/receipt report. It is allowed only for a numeric document whose status
-    ''' is "F", and only when the note's carteira has Ref_Recibo set.
+    ''' is Fechado, and only when the note's carteira has Ref_Recibo set.
     ''' </summary>
     Private Sub Relatorio_Duplicata()
         Try
-            If Not IsNumeric(Dados_Cabecalho.Nr_Documento.Text) Or Not Dados_Cabecalho.Cod_Status.Text = "F" Then
+            If Not IsNumeric(Dados_Cabecalho.Nr_Documento.Text) Or Not Dados_Cabecalho.Cod_Status = Mivorio.Empresarial.Utilitarios.Enums.Faturamento.EStatusLancamento.Fechado Then
                 MsgBox("Selecione uma nota para imprimir o relat鏎io.", vbCritical + vbOKOnly, My.Application.Info.Title)
                 Exit Sub
             End If
@@ -93,8 +93,8 @@ Partial Public Class frm_Notas_Faturamento_Parcelas
     End Sub
     Private Sub Alterar()
         Try
-            ' Notes with status "F" or "L" are closed, and their installments cannot be edited.
-            If Dados_Cabecalho.Cod_Status.Text = "F" Or Dados_Cabecalho.Cod_Status.Text = "L" Then
+            ' Notes with status Fechado or Liberado are closed, and their installments cannot be edited.
+            If Dados_Cabecalho.Cod_Status = Mivorio.Empresarial.Utilitarios.Enums.Faturamento.EStatusLancamento.Fechado Or Dados_Cabecalho.Cod_Status = Mivorio.Empresarial.Utilitarios.Enums.Faturamento.EStatusLancamento.Liberado Then
                 MsgBox("A Nota " & Dados_Cabecalho.Nr_Documento.Text & " est fechada n鉶 ser鉶 permitidas altera貿es de parcelas.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                 Exit Sub
             End If

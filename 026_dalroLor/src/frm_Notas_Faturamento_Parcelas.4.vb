@@ -1,3 +1,4 @@
+Imports nMivorio.Utils.Extensions
 Partial Public Class frm_Notas_Faturamento_Parcelas
     Inherits System.Windows.Forms.Form
 
@@ -118,7 +119,7 @@ Partial Public Class frm_Notas_Faturamento_Parcelas
 
             ' Closed or cancelled invoices accept no new installments. The status is read live
             ' from the calling form's control.
-            If Me.Dados_Cabecalho.Cod_Status.Text = cp_Fechado Or Me.Dados_Cabecalho.Cod_Status.Text = cp_Cancelado Then
+            If Me.Dados_Cabecalho.Cod_Status = cp_Fechado Or Me.Dados_Cabecalho.Cod_Status = cp_Cancelado Then
 
                 Exit Sub
 
@@ -192,8 +193,8 @@ Partial Public Class frm_Notas_Faturamento_Parcelas
                         Me.Dados_Cabecalho.Cod_Lancamento = frm_Notas_Faturamento_NFSe.lbl_Cod
                         Me.Dados_Cabecalho.Cod_Entidade = frm_Notas_Faturamento_NFSe.txt_Cliente
                         Me.Dados_Cabecalho.Ds_Entidade = frm_Notas_Faturamento_NFSe.lbl_Cliente
-                        Me.Dados_Cabecalho.Cod_Status = frm_Notas_Faturamento_NFSe.ed_Status
-                        Me.Dados_Cabecalho.Cod_Status_NFE = frm_Notas_Faturamento_NFSe.ed_Status_NFE
+                        Me.Dados_Cabecalho.Cod_Status = frm_Notas_Faturamento_NFSe.ed_Status.Text.ToInt().ToEnum(Of Mivorio.Empresarial.Utilitarios.Enums.Faturamento.EStatusLancamento)(0).Value
+                        Me.Dados_Cabecalho.Cod_Status_NFE = frm_Notas_Faturamento_NFSe.ed_Status_NFE.Text.ToInt().ToEnum(Of Mivorio.Empresarial.Utilitarios.Enums.Faturamento.EStatusNfe)(0).Value
                         Me.Dados_Cabecalho.Nr_Documento = frm_Notas_Faturamento_NFSe.ed_Documento
                         Me.Dados_Cabecalho.Dt_Emissao = frm_Notas_Faturamento_NFSe.txt_DtEmissao
                         Me.Dados_Cabecalho.Ds_Usuario = frm_Notas_Faturamento_NFSe.lbl_Usuario
@@ -216,8 +217,8 @@ Partial Public Class frm_Notas_Faturamento_Parcelas
                         Me.Dados_Cabecalho.Cod_Lancamento = frm_Notas_Faturamento.lbl_Cod
                         Me.Dados_Cabecalho.Cod_Entidade = frm_Notas_Faturamento.txt_Cliente
                         Me.Dados_Cabecalho.Ds_Entidade = frm_Notas_Faturamento.lbl_Cliente
-                        Me.Dados_Cabecalho.Cod_Status = frm_Notas_Faturamento.ed_Status
-                        Me.Dados_Cabecalho.Cod_Status_NFE = frm_Notas_Faturamento.ed_Status_NFE
+                        Me.Dados_Cabecalho.Cod_Status = frm_Notas_Faturamento._statusLancamento
+                        Me.Dados_Cabecalho.Cod_Status_NFE = frm_Notas_Faturamento._statusNfe
                         Me.Dados_Cabecalho.Nr_Documento = frm_Notas_Faturamento.ed_Documento
                         Me.Dados_Cabecalho.Ds_Especie = frm_Notas_Faturamento.txt_Especie
                         Me.Dados_Cabecalho.Dt_Emissao = frm_Notas_Faturamento.txt_DtEmissao

@@ -252,7 +252,7 @@ Partial Public Class frm_Notas_Faturamento_Parcelas
             Call Carrega_Totais_Parcelas()
 
             ' Open or pending invoices are located straight away with Codigo_Pesquisado set to 1.
-            If (Me.Dados_Cabecalho.Cod_Status.Text = "Aberta") Or (Me.Dados_Cabecalho.Cod_Status.Text = "Aguardando Análise") Then
+            If (Me.Dados_Cabecalho.Cod_Status = Mivorio.Empresarial.Utilitarios.Enums.Faturamento.EStatusLancamento.EmAberto) Or (Me.Dados_Cabecalho.Cod_Status = Mivorio.Empresarial.Utilitarios.Enums.Faturamento.EStatusLancamento.Pendente) Then
                 Codigo_Pesquisado = 1
                 Call Localizar()
             End If
@@ -279,9 +279,9 @@ Partial Public Class frm_Notas_Faturamento_Parcelas
                 Exit Sub
             End If
 
-            ' The sum check only applies when the invoice status is neither "Aberta" nor
-            ' "Aguardando Análise", and only when Verifica_Parcelas accepts the payment form.
-            If (Me.Dados_Cabecalho.Cod_Status.Text <> "Aberta") And (Me.Dados_Cabecalho.Cod_Status.Text <> "Aguardando Análise") Then
+            ' The sum check only applies when the invoice status is neither EmAberto nor
+            ' Pendente, and only when Verifica_Parcelas accepts the payment form.
+            If (Me.Dados_Cabecalho.Cod_Status <> Mivorio.Empresarial.Utilitarios.Enums.Faturamento.EStatusLancamento.EmAberto) And (Me.Dados_Cabecalho.Cod_Status <> Mivorio.Empresarial.Utilitarios.Enums.Faturamento.EStatusLancamento.Pendente) Then
                 If Verifica_Parcelas(ed_FrPagto.Text) Then
                     ' Both totals are currency-formatted text. CDbl parses them using the current
                     ' culture, so both must be formatted the same way.

@@ -210,7 +210,7 @@ Partial Public Class frm_Notas_Faturamento_Parcelas
                             Calcula_Melhor_Dia_Forma_Pagamento(Dados_Cabecalho.Cod_Forma_Pagamento.Text, Melhor_Dia)
                         End If
                         If IsNumeric(Dados_Cabecalho.Cd_Convenio.Text) Then
-                            Calcula_Melhor_Dia_Convenio(Dados_Cabecalho.Cd_Convenio.Text, Melhor_Dia)
+                            Calcula_Melhor_Dia_Convenio(Dados_Cabecalho.Cd_Convenio.Text, Melhor_Dia, "")
                         End If
 
                         Do While Not .EOF

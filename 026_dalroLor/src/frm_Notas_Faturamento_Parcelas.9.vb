@@ -26,7 +26,7 @@ Partial Public Class frm_Notas_Faturamento_Parcelas
 
     Private Sub btn_Duplicata_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Duplicata.Click
         Try
-            If Not (IsNumeric(Dados_Cabecalho.Nr_Documento.Text)) Or Dados_Cabecalho.Cod_Status.Text <> "C" Then
+            If Not (IsNumeric(Dados_Cabecalho.Nr_Documento.Text)) Or Dados_Cabecalho.Cod_Status <> Mivorio.Empresarial.Utilitarios.Enums.Faturamento.EStatusLancamento.Cancelado Then
                 MsgBox(" Geração da duplicata somente é possivel com o cadastro salvo", MsgBoxStyle.Critical, My.Application.Info.Title)
                 Exit Sub
             End If

@@ -241,7 +241,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                 ' same pass. If a later item lacks stock, earlier items have already been updated.
                 Do Until .EOF
                     If Not Verifica_Estoque_Material(CLng(.Fields("CD_CME").Value), CLng(.Fields("CD_MATERIAL").Value), CLng(ed_Filial.Text), .Fields("NR_QUANTIDADE").Value,
-                                                      .Fields("CD_LOTE").Value, .Fields("CD_ALMOXARIFADO").Value) Then
+                                                      .Fields("CD_LOTE").Value, .Fields("CD_ALMOXARIFADO").Value, True) Then
                         .Close()
                         TbMaterial_Item = Nothing
                         Return False

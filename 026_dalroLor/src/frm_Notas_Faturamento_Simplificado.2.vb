@@ -1,3 +1,4 @@
+Imports Ninject
 Imports System.Data.SqlClient
 Imports Mivorio.Empresarial.Entities.Faturamento.NotaFiscal
 Imports Mivorio.Empresarial.Negocios.Faturamento

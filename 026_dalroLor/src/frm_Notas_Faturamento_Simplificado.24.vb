@@ -146,7 +146,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
             If Exibe_Lancamentos_Chave_Duplicada(ed_NFE.Text, lbl_Cod.Text) Then Exit Sub
             ' The extra count checks only run when the stored status description mentions
             ' DUPLICIDADE.
-            If _statusNfe.GetDescription().ToUpper().Contains("DUPLICIDADE") Then
+            If Mivorio.Empresarial.Utilitarios.UtilitarioEnumerador.BuscarDescricaoEnumerador(_statusNfe).ToUpper().Contains("DUPLICIDADE") Then
                 ' One matching row is tolerated here, so a key held by a single launch passes.
                 ' Doubling the quotes keeps the key a plain SQL literal.
                 If Busca_Count("TBL_NOTAS_FATURAMENTO", "NR_CHAVE_NFE = '" & Replace(ed_NFE.Text, "'", "''") & "'") > 1 Then

@@ -50,7 +50,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
             MDL_NFE_NFCE.Cod_Lancamento = lbl_Cod.Text
 
             'Busca Nome Certificado
-            If Not (Contains(Ds_Software_NFSE, New String() {"SIMPLISS", "AGILI BLUE - CORE"})) Then
+            If Not (Funcoes.Contains(Ds_Software_NFSE, New String() {"SIMPLISS", "AGILI BLUE - CORE"})) Then
                 ' Ds_Nome_Certificado is kept on the form, so the certificate is looked up only
                 ' while it is blank. A blank result ends the function with False and no message
                 ' here.

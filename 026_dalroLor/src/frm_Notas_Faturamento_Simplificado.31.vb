@@ -146,7 +146,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
         If Funcoes.VerificarIntegracaoTalroLix() _
           AndAlso IsNumeric(Me.lbl_Cod.Text) _
           AndAlso IsNumeric(Me.txt_Cliente.Text) _
-          AndAlso _statusLancamento > StatusLancamento.Aberta Then
+          AndAlso _statusLancamento > Mivorio.Empresarial.Utilitarios.Enums.Faturamento.EStatusLancamento.EmAberto Then
 
             If _vendaProcessada IsNot Nothing _
                 AndAlso _vendaProcessada.Darf IsNot Nothing Then

@@ -422,7 +422,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                     If Me.X_Exibir_Dados_Estoque Then
                         Dim it_ds As New DataSet
                         Dim itens_estoque() As String
-                        itens_estoque = Get_Estoque_Produto(CStr(Me.txt_Produto.Text), Codigo_Filial, "")
+                        it_ds = Get_Estoque_Produto(CStr(Me.txt_Produto.Text), Codigo_Filial, "")
                     End If
 
                     '---- Verifica se Produto possui Carteira Autorizada ----

@@ -118,7 +118,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
             End If
 
             If Not gravacaoAutomaticaLote Then
-                Funcoes.Verifica_Permite_Item_Duplicado(_codigoItem, txt_Produto, "CD_MATERIAL", dgv_Detalhamento)
+                Funcoes.Verifica_Permite_Item_Duplicado(_codigoItem, txt_Produto, "CD_MATERIAL", dgv_Detalhamento, False)
             End If
 
             ' One message covers all flagged fields, and focus moves to the first error.
@@ -155,7 +155,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                 If Not Funcoes.Limite_Venda_Mes(frm_Notas_Faturamento.txt_Cliente.Text, txt_Produto.Text, txt_NrQuantidade.Text, frm_Notas_Faturamento.txt_DtEmissao.Text) Then Exit Sub
             End If
 
-            comissao = Funcoes.Get_Comissao_Vendedor_Produto_Servico(txt_Vendedor.Text, comissao)
+            comissao = Funcoes.Get_Comissao_Vendedor_Produto_Servico(txt_Vendedor.Text, comissao, False)
             If Not X_Produto_Promocao Then
                 ' Promotional items skip the minimum sale value check. They also skip the minimum
                 ' margin check after saving.
@@ -321,7 +321,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                 End If
             End If
 
-            Funcoes.Get_Regra_OBS_NF_Item(txt_Codigo.Text, _codigoItem, txt_OBS.Text.Trim)
+            Funcoes.Get_Regra_OBS_NF_Item(txt_Codigo.Text, _codigoItem, txt_OBS.Text.Trim, 1)
 
             frm_Principal.st_Status.Text = "Gravação Concluída com Sucesso."
             Procedures.Lei_Transparencia_Itens(Me, txt_OBS.Text, txt_Codigo.Text, _codigoItem)

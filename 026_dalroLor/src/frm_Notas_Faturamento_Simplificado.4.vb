@@ -288,13 +288,13 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
 
                     ' The current screen values are captured after the fields are locked, so the
                     ' snapshot reflects the saved state.
-                    Vetor_Dados_Atual = DBO.Procedures.Carrega_Vetor_Dados_Tela(Me)
+                    Vetor_Dados_Atual = Procedures.Carrega_Vetor_Dados_Tela(Me)
 
                     ' Case 1 resets both vectors to length 1. The first pass through here after a
                     ' new record only stores the snapshot. Later passes write the difference
                     ' between the previous snapshot and the current one.
                     If Vetor_Dados_Anterior.Length > 1 Then
-                        DBO.Procedures.Grava_Vetor_Dados_Tela(Me, "TBL_NOTAS_FATURAMENTO", Me.lbl_Cod.Text, Vetor_Dados_Atual, Vetor_Dados_Anterior)
+                        Procedures.Grava_Vetor_Dados_Tela(Me, "TBL_NOTAS_FATURAMENTO", Me.lbl_Cod.Text, Vetor_Dados_Atual, Vetor_Dados_Anterior)
                     End If
 
                     Vetor_Dados_Anterior = Vetor_Dados_Atual
@@ -335,7 +335,7 @@ Prosseguir:
             ' 0.
             Dim statusNfse As Integer = If(IsNumeric(txt_Codigo.Text), Funcoes.retornarValorConsulta(Of Integer)($"SELECT CD_STATUS_NFSE FROM TBL_NOTAS_FATURAMENTO WHERE CD_LANCAMENTO = {LiteralNumerico(txt_Codigo.Text)}", 0, False), 0)
             ' The send button appears when either the NF-e or the NF-S-e has been transmitted.
-            btnEnviarEDoc.Visible = ((_statusNfe = Enums.Faturamento.EStatusNfe.Transmitida) Or (statusNfse = Enums.Faturamento.EStatusNfse.Transmitida))
+            btnEnviarEDoc.Visible = ((_statusNfe = Enums.Faturamento.EStatusNfe.Transmitida) Or (statusNfse = Mivorio.Empresarial.Entities.Faturamento.Enumeradores.StatusNfse.EmProcessamento))
             txt_VlCotacao.Enabled = False
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)

@@ -417,7 +417,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                 Return False
             End If
             Dim codigoEntidade As Integer = CInt(Me.txt_Cliente.Text)
-            Dim entidade As Entidade = _entidadeRepositorio.ObterEntidade(codigoEntidade)
+            Dim entidade = _entidadeRepositorio.ObterEntidade(codigoEntidade)
             If entidade IsNot Nothing AndAlso entidade.EntidadePublica = TipoEntidadePublica.Sim Then
                 Return True
             End If

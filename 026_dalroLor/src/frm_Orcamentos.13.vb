@@ -451,7 +451,7 @@ Partial Public Class frm_Orcamentos
                             '=== FIM DA REGRA DE IMPOSTOS.
 
                             If X_Regra_OBS_Gerar_NF = True Then
-                                ObsInfoNF = Funcoes.Get_Regra_OBS_NF_Item(cd_lancamento_nota, NrItem)
+                                ObsInfoNF = Funcoes.Get_Regra_OBS_NF_Item(cd_lancamento_nota, NrItem, "", 1)
                                 If Trim(ObsInfoNF) <> "" Then
                                     If rsNotas.Fields("DS_OBS").Value.ToString.IndexOf(ObsInfoNF) < 0 Then
                                         ExecutarComTextos("UPDATE DBO.TBL_NOTAS_FATURAMENTO_ITENS SET DS_INFO_ADICIONAL_NFE = CASE WHEN DS_INFO_ADICIONAL_NFE Is NULL THEN ? ELSE DS_INFO_ADICIONAL_NFE + ' ' + ? END WHERE CD_LANCAMENTO = " & cd_lancamento_nota & " AND CD_ITEM = " & NrItem, ObsInfoNF, ObsInfoNF)
@@ -623,7 +623,7 @@ Partial Public Class frm_Orcamentos
                 Mensagem_Final = Mensagem_Final + vbNewLine & "Código de Lançamento Número: " & cd_lancamento_nota
             End If
 
-            Gravar_Log_Manual(Me.lbl_Cod.Text, "TBL_ORCAMENTOS", "", "GEROU NOTA FATURAMENTO" & " - FUNCAO: " & MethodBase.GetCurrentMethod().Name, , Me)
+            Gravar_Log_Manual(Me.lbl_Cod.Text, "TBL_ORCAMENTOS", "", "GEROU NOTA FATURAMENTO" & " - FUNCAO: " & MethodBase.GetCurrentMethod().Name, "", Me)
 
             ConexaoBd.CnBanco.Execute($"UPDATE TBL_NOTAS_FATURAMENTO SET VL_FCP_ST = (SELECT SUM(VL_FCP_ST) FROM TBL_NOTAS_FATURAMENTO_ITENS WHERE CD_LANCAMENTO = {cd_lancamento_nota}) WHERE CD_LANCAMENTO =  {cd_lancamento_nota}")
 

@@ -276,7 +276,7 @@ Partial Public Class frm_Orcamentos_Balcao
 
             Dim Ds_Dataset As New DataSet
 
-            Ds_Dataset = Get_Estoque_Produto(txt_Produto.Text, Codigo_Filial)
+            Ds_Dataset = Get_Estoque_Produto(txt_Produto.Text, Codigo_Filial, "")
 
             If Ds_Dataset.Tables.Count > 0 Then
                 If Ds_Dataset.Tables(0).Rows.Count > 0 Then

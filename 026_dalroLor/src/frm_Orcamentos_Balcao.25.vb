@@ -86,7 +86,7 @@ Partial Public Class frm_Orcamentos_Balcao
             Application.DoEvents()
 
             If TbCabecalho.Fields("NR_DIAS_VALIDADE_ORCAMENTO").Value > 0 Then
-                If DateDiff(DateInterval.Day, txt_DtEmissao.Text, Dt_Servidor) > TbCabecalho.Fields("NR_DIAS_VALIDADE_ORCAMENTO").Value Then
+                If DateDiff(DateInterval.Day, CDate(txt_DtEmissao.Text), CDate(Dt_Servidor)) > TbCabecalho.Fields("NR_DIAS_VALIDADE_ORCAMENTO").Value Then
                     MsgBox("VALIDADE DO ORÇAMENTO EXPIROU PARA O CLIENTE ATUAL!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                     Exit Sub
                 End If
@@ -445,7 +445,7 @@ Partial Public Class frm_Orcamentos_Balcao
 
                     Do While Not TbAuxiliar2.EOF
 
-                        Dim gradeServico = New Mivorio.Empresarial.Negocios.Faturamento.BuscaGradeTributariaServico(_contexto, OrigemPagamento.Orcamento, txt_Codigo.Text).Buscar(TbItens.Fields("CD_MATERIAL").Value)
+                        Dim gradeServico = New Mivorio.Empresarial.Negocios.Faturamento.BuscaGradeTributariaServico(_contexto, OrigemPagamento.Orcamento, CInt(txt_Codigo.Text), Nothing).Buscar(TbItens.Fields("CD_MATERIAL").Value)
 
                         If TbItens.Fields("X_SERVICO").Value = False Then
                             Codigo_Operacao_Saida = (Funcoes.Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "CD_CME", "TMP_IMPORTAR_LANCAMENTOS", "CD_MATERIAL = " & TbItens.Fields("CD_MATERIAL").Value & " AND CD_IMPORTACAO = " & TbAuxiliar2.Fields("CD_IMPORTACAO").Value & " AND CD_ITEM = " & TbItens.Fields("CD_ITEM").Value & " AND CD_USUARIO = " & Codigo_Usuario, "", ""))

@@ -19,6 +19,7 @@ Imports System.Data.SqlClient
 Imports System.Reflection
 Imports System.Text
 Imports System.Transactions
+Imports OrcamentoItem = Mivorio.Empresarial.Dominio.Entidades.OrcamentoItem
 
 Partial Public Class frm_Orcamentos_Balcao
     Inherits System.Windows.Forms.Form

@@ -246,7 +246,7 @@ Partial Public Class frm_Orcamentos_Balcao
                         If IsNumeric(TbCabecalho.Fields("CD_TABELA_PRECO").Value) Then
                             If TbCabecalho.Fields("CD_TABELA_PRECO").Value <> txt_Tabela_Preco.Text OrElse
                                TbCabecalho.Fields("CD_FORMA_PAGAMENTO").Value <> txt_FrPagto.Text Then
-                                Call Atualizar_Valores_Tabela_Preco(Me.Name)
+                                Call Atualizar_Valores_Tabela_Preco(Me.Name, True, "")
 
                                 Carrega_Totais_NF()
 

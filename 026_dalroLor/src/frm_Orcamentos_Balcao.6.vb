@@ -16,6 +16,7 @@ Imports Mivorio.Empresarial.Entities.Excecoes.Pagamentos
 Imports Mivorio.Empresarial.BD
 Imports Mivorio.Empresarial.Design.ViewModels.Enums
 Imports Mivorio.Empresarial.Entities.Enumeradores
+Imports Orcamento = Mivorio.Empresarial.Entities.Faturamento.Orcamento.Orcamento
 
 Partial Public Class frm_Orcamentos_Balcao
     Inherits System.Windows.Forms.Form
@@ -42,7 +43,7 @@ Partial Public Class frm_Orcamentos_Balcao
     ''' </summary>
     Private Sub GerarPagamentoAutomaticamente()
         Try
-            _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.Orcamento, Enumeradores.TipoPagamento.Receber, txt_Codigo.Text)
+            _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.Orcamento, Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento.Receber, txt_Codigo.Text)
 
             If _lancamentoServico.RetornarTodosPagamentos().Count >= 0 Then RecalcularPagamentos()
 
@@ -63,7 +64,7 @@ Partial Public Class frm_Orcamentos_Balcao
         End Try
     End Sub
     Private Sub RecalcularPagamentos()
-        Dim lancamento As Mivorio.Empresarial.Negocios.Faturamento.PagamentoLancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.Orcamento, Enumeradores.TipoPagamento.Receber, txt_Codigo.Text)
+        Dim lancamento As Mivorio.Empresarial.Negocios.Faturamento.PagamentoLancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.Orcamento, Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento.Receber, txt_Codigo.Text)
 
         lancamento.RecalcularPagamentos()
     End Sub

@@ -17,6 +17,7 @@ Imports Mivorio.Empresarial.Repositorio.Faturamentos.Orcamentos
 Imports Mivorio.Empresarial.Repositorio.Financeiro
 Imports Mivorio.Empresarial.Repositorio.Materiais
 Imports Mivorio.Empresarial.Repositorio.Usuarios
+Imports FormaPagamento = Mivorio.Empresarial.BD.Tabelas.FormaPagamento
 Partial Public Class frm_Orcamentos_Balcao
 
     ''' <summary>

@@ -218,7 +218,7 @@ Partial Public Class frm_Orcamentos_Gerar_Dados_Automaticos
             ' A local certificate is only required when central certificate use does not report
             ' True. The chosen name is kept in Ds_Nome_Certificado, so the selection runs at most
             ' once while it stays filled.
-            If CentralCertificadosServico.ObterUsoCentralCertificados()?.GetValueOrDefault() = False Then
+            If CentralCertificadosServico.ObterUsoCentralCertificados().GetValueOrDefault() = False Then
                 If Trim(Ds_Nome_Certificado) = "" Then
                     Ds_Nome_Certificado = nfe.Busca_Nome_X509()
                     If Trim(Ds_Nome_Certificado) = "" Then

@@ -39,7 +39,7 @@ Partial Public Class frm_Orcamentos_Itens
     Private X_Nome_Venda_Produto As Boolean = False
 
     Private Cod_Vendedor_Indicador As String = ""
-    Private Cod_CME As String = ""
+    Friend Cod_CME As String = ""
     Private Ds_CME As String = ""
     Private _usuarioRepositorio As IUsuarioRepositorio = New UsuarioRepositorio(RepositorioBaseEmpresarial.ObterInstancia)
     Dim Ds_UF_Entidade As String = ""

@@ -60,7 +60,7 @@ Partial Public Class frm_Orcamentos_Itens
                 Exit Sub
             End If
 
-            If Get_Lancamento_Vencido(frm_Orcamentos.txt_DtVencimento.Text, Me) Then
+            If Get_Lancamento_Vencido(frm_Orcamentos.txt_DtVencimento.Text, Me, True, False) Then
                 Exit Sub
             End If
 

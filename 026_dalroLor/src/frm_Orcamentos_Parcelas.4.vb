@@ -153,7 +153,7 @@ Partial Public Class frm_Orcamentos_Parcelas
             If frm_Chamou_Parcelas = "frm_Orcamentos" Then
                 ed_Orcamento.Text = frm_Orcamentos.lbl_Cod.Text
                 ed_Cliente.Text = frm_Orcamentos.txt_Cliente.Text
-                ' The client name comes from txt_Cliente_Digitado here, but from lbl_Cliente on
+                ' The client name comes from txt_Cliente_Digitado here, but from lkb_Cliente on
                 ' the counter screen.
                 lab_Cliente.Text = frm_Orcamentos.txt_Cliente_Digitado.Text
                 ed_DtEmissao.Text = frm_Orcamentos.txt_DtEmissao.Text
@@ -169,7 +169,7 @@ Partial Public Class frm_Orcamentos_Parcelas
             If frm_Chamou_Parcelas = "frm_Orcamentos_Balcao" Then
                 ed_Orcamento.Text = frm_Orcamentos_Balcao.lbl_Cod.Text
                 ed_Cliente.Text = frm_Orcamentos_Balcao.txt_Cliente.Text
-                lab_Cliente.Text = frm_Orcamentos_Balcao.lbl_Cliente.Text
+                lab_Cliente.Text = frm_Orcamentos_Balcao.lkb_Cliente.Text
                 ed_DtEmissao.Text = frm_Orcamentos_Balcao.txt_DtEmissao.Text
                 ed_Usuario.Text = frm_Orcamentos_Balcao.lbl_Usuario.Text
                 ed_Carteira.Text = frm_Orcamentos_Balcao.txt_Carteira.Text

@@ -181,8 +181,8 @@ Partial Public Class frm_Orcamentos_Parcelas
                                             mEmiss = CDate(frm_Orcamentos_Balcao.txt_DtEmissao.Text).AddDays(mRsParceiro.Fields("QT_Dias").Value)
                                     End Select
                                     Dim mDia_Venc As String = Nr_Parcela
-                                    Dim mMes_Venc As String = DatePart(DateInterval.Month, mEmiss)
-                                    Dim mAno_Venc As String = DatePart(DateInterval.Year, mEmiss)
+                                    Dim mMes_Venc As String = DatePart(DateInterval.Month, CDate(mEmiss))
+                                    Dim mAno_Venc As String = DatePart(DateInterval.Year, CDate(mEmiss))
                                     Dim mUlt_Dia As String = Date.DaysInMonth(mAno_Venc, mMes_Venc)
                                     If CDbl(mDia_Venc) > CDbl(mUlt_Dia) Then
                                         mDia_Venc = mUlt_Dia

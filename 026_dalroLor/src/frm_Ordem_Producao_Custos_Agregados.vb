@@ -22,7 +22,7 @@ Public Class frm_Ordem_Producao_Custos_Agregados
         Campo("Descrição", "DS_CUSTO", txt_Custo)
         Campo("Conta Contábil Débito", "CD_CONTA_DEBITO", txtCodigoContabilDebito, btn_Conta_Debito, lbl_Conta_Debito)
         Campo("Conta Contábil Crédito", "CD_CONTA_CREDITO", txtCodigoContabilCredito, btn_Conta_Credito, lbl_Conta_Credito)
-        Linha(pnl_Campos, "", btn_Produtos)
+        Linha_Tela(pnl_Campos, "", btn_Produtos)
     End Sub
 
     ''' <summary>The code field, under the name the change log reads.</summary>

@@ -191,7 +191,7 @@ Partial Public Class frm_Ordem_Servico
 
                             Call Busca_Natureza(adodbConsulta.Fields("CD_MATERIAL").Value, Cd_Natureza, Ds_Natureza)
 
-                            Dataset_Grade = Get_Grade_Tributaria(Me, "", txt_Cliente.Text, adodbConsulta.Fields("CD_MATERIAL").Value, Cd_UF, False)
+                            Dataset_Grade = Get_Grade_Tributaria(Me, "", txt_Cliente.Text, adodbConsulta.Fields("CD_MATERIAL").Value, Cd_UF, False, 0, 0)
 
                             If Dataset_Grade.Tables.Count > 0 Then
                                 If Dataset_Grade.Tables(0).Rows.Count > 0 Then
@@ -507,7 +507,7 @@ Partial Public Class frm_Ordem_Servico
                 Call GravarMD5(String.Format("CD_ORDEM = {0}", lbl_Cod.Text), "TBL_ORDEM_SERVICO")
             End If
 
-            If Calcula_Estoque_OS(lbl_Cod.Text, Me, , X_Valida_Estoque_Materia_Prima) = False Then
+            If Calcula_Estoque_OS(lbl_Cod.Text, Me, False, X_Valida_Estoque_Materia_Prima) = False Then
                 Transacao_Cancelar(Me)
                 Call Loading_Fim()
 
@@ -539,7 +539,7 @@ Partial Public Class frm_Ordem_Servico
 
             Call Loading_Fim()
 
-            Call New PagamentoLancamentoServico(CType(OrigemPagamento.OrdemServico, OrigemPagamento), CType(Enumeradores.TipoPagamento.Receber, Enumeradores.TipoPagamento), CInt(txt_Codigo.Text)).
+            Call New PagamentoLancamentoServico(CType(OrigemPagamento.OrdemServico, OrigemPagamento), CType(Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento.Receber, Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento), CInt(txt_Codigo.Text)).
                  CopiarPagamentos(CType(OrigemPagamento.Orcamentos, OrigemPagamento), CInt(Cd_OrcamentoGerado), False)
 
             Call Verifica_Regra_Impostos(Me, Cd_OrcamentoGerado, CLng(5))

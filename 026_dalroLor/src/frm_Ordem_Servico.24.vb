@@ -275,7 +275,7 @@ Partial Public Class frm_Ordem_Servico
                         Me.Al_PIS = 0
 
                         If Rst_Importar_Itens.Fields("X_SERVICO").Value = False Then
-                            X_DS_UF = Get_Grade_Tributaria(Me, "", Me.txt_Cliente.Text, Rst_Importar_Itens.Fields("CD_MATERIAL").Value, DS_UF_Origem, False)
+                            X_DS_UF = Get_Grade_Tributaria(Me, "", Me.txt_Cliente.Text, Rst_Importar_Itens.Fields("CD_MATERIAL").Value, DS_UF_Origem, False, 0, 0)
                             If X_DS_UF.Tables.Count > 0 Then
                                 If X_DS_UF.Tables(0).Rows.Count > 0 Then
                                     If IsNumeric(X_DS_UF.Tables(0).Rows(0).Item("CD_CME_SAIDA").ToString) AndAlso Not IsNumeric(X_Cod_CME) Then

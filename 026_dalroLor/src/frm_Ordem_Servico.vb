@@ -19,6 +19,7 @@ Imports Mivorio.Empresarial.Repositorio.Financeiro
 Imports Mivorio.Empresarial.Repositorio.Materiais
 Imports Mivorio.Empresarial.BD
 Imports Mivorio.Empresarial.Utilitarios
+Imports FormaPagamento = Mivorio.Empresarial.BD.Tabelas.FormaPagamento
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frm_Ordem_Servico

@@ -32,11 +32,11 @@ Public Class frm_Ordem_Servico_Equipamentos
         Me.KeyPreview = True
         dgv_Equipamentos = Grade(Me, "dgv_Equipamentos")
         Dim Painel = Painel_Campos(Me, 210)
-        Linha(Painel, "Ordem / Item", ed_Ordem, ed_Item, lbl_ID)
-        Linha(Painel, "Fornecedor Autorizado", ed_Fornecedor)
-        Linha(Painel, "Equipamento", txt_Equipamento, btn_Equipamento, lbl_Equipamento)
-        Linha(Painel, "Nº de Série", txt_Serie)
-        Linha(Painel, "Observações", txt_OBS)
+        Linha_Tela(Painel, "Ordem / Item", ed_Ordem, ed_Item, lbl_ID)
+        Linha_Tela(Painel, "Fornecedor Autorizado", ed_Fornecedor)
+        Linha_Tela(Painel, "Equipamento", txt_Equipamento, btn_Equipamento, lbl_Equipamento)
+        Linha_Tela(Painel, "Nº de Série", txt_Serie)
+        Linha_Tela(Painel, "Observações", txt_OBS)
         Barra_Botoes(Me, btn_Novo, btn_Salvar, btn_Excluir, New ToolStripSeparator, btn_Sair)
     End Sub
 

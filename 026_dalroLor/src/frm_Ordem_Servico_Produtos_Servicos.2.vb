@@ -149,7 +149,7 @@ Partial Public Class frm_Ordem_Servico_Produtos_Servicos
                         dgv_Produtos_Vinculado.Enabled = True
                         frm_Principal.ErrorProvider.Clear()
 
-                        Vetor_Dados_Atual() = Carrega_Vetor_Dados_Tela(Me)
+                        Vetor_Dados_Atual = Carrega_Vetor_Dados_Tela(Me)
                         ' A new record's first save writes no change log: Case 1 left the previous
                         ' snapshot with one slot, so only later saves, which have a real earlier
                         ' snapshot, are compared and logged.
@@ -157,7 +157,7 @@ Partial Public Class frm_Ordem_Servico_Produtos_Servicos
 
                         ' The snapshot just taken becomes the baseline that the next save is
                         ' compared against.
-                        Vetor_Dados_Anterior() = Vetor_Dados_Atual
+                        Vetor_Dados_Anterior = Vetor_Dados_Atual
                 End Select
             End If
             st_Status.Text = "Pronto."

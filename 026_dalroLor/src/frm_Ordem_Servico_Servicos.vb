@@ -1,7 +1,8 @@
 Imports System.Reflection
 
 ''' <summary>
-''' The services of a service order (TBL_ORDEM_SERVICO_SERVICOS), opened from frm_Ordem_Servico:
+''' The services of a service order (TBL_ORDEM_SERVICO_SERVICOS), opened from frm_Ordem_Servico (or
+''' frm_Ordem_Servico_Simplificado, named in frm_Chamou):
 ''' the order, customer, issue date and payment method come from that screen; services are added
 ''' through frm_PesqServicos_Gravar_Itens (which writes the rows of this order), the chosen row's
 ''' service, technician and quantity are edited and saved here, and rows are deleted. lbl_ID holds
@@ -40,22 +41,31 @@ Public Class frm_Ordem_Servico_Servicos
         Me.KeyPreview = True
         dgv_Detalhamento = Grade(Me, "dgv_Detalhamento")
         Dim Campos = Painel_Campos(Me, 250)
-        Linha(Campos, "Ordem / Item", ed_Ordem, ed_Item, lbl_ID)
-        Linha(Campos, "Cliente", ed_Fornecedor, lbl_Fornecedor)
-        Linha(Campos, "Emissão / Forma Pagto.", lab_DtEmissao, lab_FrPagto)
-        Linha(Campos, "Serviço", txt_Servico, lbl_Servico)
-        Linha(Campos, "Técnico", txt_Tecnico, lbl_Tecnico)
-        Linha(Campos, "Quantidade / Vl. Unitário", txt_Quantidade, txt_VlUnitario)
+        Linha_Tela(Campos, "Ordem / Item", ed_Ordem, ed_Item, lbl_ID)
+        Linha_Tela(Campos, "Cliente", ed_Fornecedor, lbl_Fornecedor)
+        Linha_Tela(Campos, "Emissão / Forma Pagto.", lab_DtEmissao, lab_FrPagto)
+        Linha_Tela(Campos, "Serviço", txt_Servico, lbl_Servico)
+        Linha_Tela(Campos, "Técnico", txt_Tecnico, lbl_Tecnico)
+        Linha_Tela(Campos, "Quantidade / Vl. Unitário", txt_Quantidade, txt_VlUnitario)
         Barra_Botoes(Me, btn_Incluir, btn_Salvar, btn_Excluir, New ToolStripSeparator, btn_Dados_Adicionais, New ToolStripSeparator, btn_Sair)
     End Sub
 
     Private Sub frm_Ordem_Servico_Servicos_Load(sender As Object, e As EventArgs) Handles Me.Load
         Try
-            ed_Ordem.Text = frm_Ordem_Servico.lbl_Cod.Text
-            ed_Fornecedor.Text = frm_Ordem_Servico.txt_Cliente.Text
-            lbl_Fornecedor.Text = frm_Ordem_Servico.lbl_Cliente.Text
-            lab_DtEmissao.Text = frm_Ordem_Servico.txt_DtEmissao.Text
-            lab_FrPagto.Text = frm_Ordem_Servico.txt_FrPagto.Text
+            ' The simplified order (frm_Ordem_Servico_Simplificado) opens the same services screen.
+            If frm_Chamou = frm_Ordem_Servico_Simplificado.Name Then
+                ed_Ordem.Text = frm_Ordem_Servico_Simplificado.lbl_Cod.Text
+                ed_Fornecedor.Text = frm_Ordem_Servico_Simplificado.txt_Cliente.Text
+                lbl_Fornecedor.Text = frm_Ordem_Servico_Simplificado.lbl_Cliente.Text
+                lab_DtEmissao.Text = frm_Ordem_Servico_Simplificado.txt_DtEmissao.Text
+                lab_FrPagto.Text = frm_Ordem_Servico_Simplificado.txt_FrPagto.Text
+            Else
+                ed_Ordem.Text = frm_Ordem_Servico.lbl_Cod.Text
+                ed_Fornecedor.Text = frm_Ordem_Servico.txt_Cliente.Text
+                lbl_Fornecedor.Text = frm_Ordem_Servico.lbl_Cliente.Text
+                lab_DtEmissao.Text = frm_Ordem_Servico.txt_DtEmissao.Text
+                lab_FrPagto.Text = frm_Ordem_Servico.txt_FrPagto.Text
+            End If
             Carrega_Grid_Itens()
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)

@@ -179,7 +179,7 @@ Sair:
 
             ' When the stored status reports duplicity, the query is refused in two cases: the key
             ' appears more than once in issued notes, or it appears at all in billing notes.
-            If _statusNfe.GetDescription().ToUpper().Contains("DUPLICIDADE") Then
+            If _statusNfe.BuscarDescricaoEnumerador().ToUpper().Contains("DUPLICIDADE") Then
                 'chaves duplicada
                 If Busca_Count("TBL_NOTAS_EMITIDAS", "NR_CHAVE_NFE = '" & Replace(ed_NFE.Text, "'", "''") & "'") > 1 Then
                     MsgBox("ATENÇÃO... NF-e com Status de DUPLICIDADE!" & vbCrLf &

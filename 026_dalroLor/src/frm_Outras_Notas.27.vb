@@ -23,7 +23,7 @@ Partial Public Class frm_Outras_Notas
 
             ' Only a launch in Emitida status may have arrival informed or reversed.
             If _statusLancamento <> Mivorio.Empresarial.Utilitarios.Enums.Faturamento.EStatusLancamento.Emitida Then
-                MsgBoxExclamation($"Atenção! O status '{_statusLancamento.GetDescription()}' não permite realizar essa operação.")
+                MsgBoxExclamation($"Atenção! O status '{_statusLancamento.BuscarDescricaoEnumerador()}' não permite realizar essa operação.")
                 Exit Sub
             End If
 
@@ -151,7 +151,7 @@ Partial Public Class frm_Outras_Notas
             If Not btn_Editar.Enabled Then Exit Sub
 
             If _statusLancamento <> Mivorio.Empresarial.Utilitarios.Enums.Faturamento.EStatusLancamento.Emitida Then
-                MsgBoxExclamation($"Atenção! O status '{_statusLancamento.GetDescription()}' não permite realizar essa operação.")
+                MsgBoxExclamation($"Atenção! O status '{_statusLancamento.BuscarDescricaoEnumerador()}' não permite realizar essa operação.")
                 Exit Sub
             End If
 

@@ -104,7 +104,7 @@ Partial Public Class frm_Outras_Notas
         sql.AppendLine("       NOTAS.NR_DOCUMENTO,")
         sql.AppendLine("       NOTAS.NR_CHAVE_NFE,")
         ' Gives the billed description only for billed notes; any other status comes back as NULL.
-        sql.AppendLine($"      CASE WHEN NOTAS.CD_STATUS = {CInt(EStatusLancamento.Faturado)} THEN '{EStatusLancamento.Faturado.GetDescription()}' END AS CD_STATUS,")
+        sql.AppendLine($"      CASE WHEN NOTAS.CD_STATUS = {CInt(EStatusLancamento.Faturado)} THEN '{EStatusLancamento.Faturado.BuscarDescricaoEnumerador()}' END AS CD_STATUS,")
         sql.AppendLine("       NOTAS.DT_EMISSAO,")
         ' The entity name is aliased as CD_ENTIDADE, so that column holds a description, not a
         ' code.

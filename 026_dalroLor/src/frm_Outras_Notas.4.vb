@@ -48,9 +48,9 @@ Partial Public Class frm_Outras_Notas
             Dim oNfe As New nfe
 
             ' AndAlso binds tighter than OrElse. The barcode is made when the note is authorized,
-            ' or the type is not 1, or it is cancelled and cancelled printing is allowed. CDouble
+            ' or the type is not 1, or it is cancelled and cancelled printing is allowed. CDbl
             ' throws on a non-numeric type, and the outer Catch reports it.
-            If _statusNfe = Enums.Faturamento.EStatusNfe.Autorizada OrElse CDouble(txt_Tipo_NFe.Text) <> 1 OrElse _statusNfe = Enums.Faturamento.EStatusNfe.Cancelada AndAlso (Variaveis.X_Permite_Impressao_Danfe_Cancelado) Then
+            If _statusNfe = Enums.Faturamento.EStatusNfe.Autorizada OrElse CDbl(txt_Tipo_NFe.Text) <> 1 OrElse _statusNfe = Enums.Faturamento.EStatusNfe.Cancelada AndAlso (Variaveis.X_Permite_Impressao_Danfe_Cancelado) Then
                 ' The image file name carries Sessao_ID, so each session writes its own barcode
                 ' file.
                 oNfe.Gera_Codigo_BarraNFE(ed_NFE.Text, My.Application.Info.DirectoryPath & "\NFe\Imagens\Barras_" & Variaveis.Sessao_ID & ".jpeg")
@@ -396,7 +396,7 @@ Partial Public Class frm_Outras_Notas
 
             listaDeDocumentos.Add(documento)
 
-            Call Funcoes.EnviarDadosQDrive(listaDeDocumentos, "importarxmlnfearray", lbl_Cod.Text)
+            Call Funcoes.EnviarDadosQDrive(listaDeDocumentos, "importarxmlnfearray", lbl_Cod.Text, False)
 
             frm_Principal.st_Status.Text = "Pronto."
             Cursor.Current = Cursors.Default

@@ -200,7 +200,7 @@ Partial Public Class frm_Outras_Notas
                     stQuery.AppendLine("INNER JOIN SEL_NOTAS_EMITIDAS AS N ON N.CD_CEREAIS = C.CD_LANCAMENTO ")
                     stQuery.AppendLine($"WHERE N.CD_NOTA = {txt_Codigo.Text}")
 
-                    Dim result = RepositorioBaseEmpresarial.ObterInstancia.BuscarPorQuery(stQuery.ToString)
+                    Dim result = DBO.RepositorioBaseEmpresarial.ObterInstancia.BuscarPorQuery(stQuery.ToString)
 
                     Dim obsLancamento = RemoverAcentos(.Fields("DS_OBS").Value, New Char() {"-"c, ":"c})
                     Dim obsSenar = If(result Is Nothing, "", $" - {RemoverAcentos(result.DS_OBS)}")

@@ -12,7 +12,7 @@ Partial Public Class frm_Outras_Notas
     ''' <param name="codigoEntidade">Código selecionado para a Entidade.</param>
     Private Sub ObterDescricaoEntidadeIntermediador(codigoEntidade As String)
         ' CInt throws on an empty or non-numeric code, and this method does not catch it.
-        Dim entidade As Entidade = _entidadeRepositorio.ObterEntidade(CInt(codigoEntidade))
+        Dim entidade As Mivorio.Empresarial.Entities.Entidades.Entidade = _entidadeRepositorio.ObterEntidade(CInt(codigoEntidade))
         ' And does not short-circuit, so both comparisons always run. A code typed in both boxes
         ' fills only the intermediary label. An unknown code leaves both labels unchanged.
         If Not IsNothing(entidade) And codigoEntidade = txtEntidadeIntermediador.Text Then

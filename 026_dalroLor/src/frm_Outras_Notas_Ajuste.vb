@@ -104,7 +104,7 @@ Public Class frm_Outras_Notas_Ajuste
       ' The minus sign is let through so negative adjustments can be typed. Every other key goes
       ' through NumerosD together with the current text.
       If e.KeyChar <> "-" Then
-         e.KeyChar = NumerosD(AscW(e.KeyChar), Me.ActiveControl.Text)
+         e.KeyChar = ChrW(NumerosD(AscW(e.KeyChar), Me.ActiveControl.Text))
       End If
    End Sub
    Private Sub txt_Valor_LostFocus(sender As Object, e As EventArgs) Handles txt_Valor.LostFocus

@@ -8,6 +8,8 @@ Imports Mivorio.Empresarial.BD
 Imports Mivorio.Empresarial.BD.Tabelas
 Imports Mivorio.Empresarial.Entities.Financeiro
 Imports Mivorio.Empresarial.Repositorio.Faturamentos.OutrasNotas
+Imports ContaCorrenteLancamentoDiario = Mivorio.Empresarial.Entities.Financeiro.LancamentoDiario
+Imports TituloReceber = Mivorio.Empresarial.BD.Tabelas.TituloReceber
 
 Partial Public Class frm_Outras_Notas_Dinamico
 

@@ -174,7 +174,7 @@ Partial Public Class frm_Outras_Notas_Dinamico
         Try
             ' Each call replaces the service held in _lancamentoServico.
             _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.LancamentoNotaFiscal,
-                                                                        Enumeradores.TipoPagamento.Receber,
+                                                                        Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento.Receber,
                                                                         codigoLancamento)
 
             _lancamentoServico.GerarPagamento()

@@ -30,7 +30,7 @@ Partial Public Class frm_Outras_Notas_Itens
                     ' When a conversion unit applies, stock is checked against the converted
                     ' quantity. Entering 2 of a unit that converts to 24 checks 24. Otherwise the
                     ' typed quantity is checked.
-                    If Verifica_Estoque_Material(txt_CME.Text, txt_Produto.Text, frm_Outras_Notas.ed_Filial.Text, If(lbl_NrQuantidade_Convertida.Text > 0, lbl_NrQuantidade_Convertida.Text, txt_NrQuantidade.Text), txt_Lote.Text, txt_Almoxarifado.Text) = False Then
+                    If Verifica_Estoque_Material(txt_CME.Text, txt_Produto.Text, frm_Outras_Notas.ed_Filial.Text, If(lbl_NrQuantidade_Convertida.Text > 0, lbl_NrQuantidade_Convertida.Text, txt_NrQuantidade.Text), txt_Lote.Text, txt_Almoxarifado.Text, True) = False Then
                         Exit Sub
                     End If
                 End If

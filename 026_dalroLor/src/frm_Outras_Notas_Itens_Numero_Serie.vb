@@ -3,6 +3,7 @@ Imports Ninject
 Imports Mivorio.Empresarial.BD
 Imports Mivorio.Empresarial.BD.Tabelas
 Imports Mivorio.Empresarial.Negocios
+Imports OutrasNotasItensNumeroSerie = Mivorio.Empresarial.Entities.Faturamento.Outras_Notas.OutrasNotasItensNumeroSerie
 
 ''' <summary>
 ''' Serial-number entry for one item of a note. It reads the header from frm_Outras_Notas and the

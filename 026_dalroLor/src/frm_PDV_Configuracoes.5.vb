@@ -487,7 +487,7 @@ Partial Public Class frm_PDV_Configuracoes
         Try
             frm_Nome = Me.Name + "_FrPagtoAdiantamento"
 
-            Centra_Pesquisa(frm_PesqPadrao, NameOf(frm_Forma_Pagamento_Adiantamento), False, False)
+            Centra_Pesquisa(frm_PesqPadrao, "frm_Forma_Pagamento_Adiantamento", False, False)
         Catch ex As Exception
             Trata_Erros(ex.Message + vbNewLine &
                 "Natureza do Evento: " + MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)

@@ -98,7 +98,7 @@ Partial Public Class frm_Painel_Gerencial
                 Dim servico As New Mivorio.Empresarial.Servico.Empresa(GetConnectionString())
                 ' The branch is looked up under Codigo_Empresa, not under the text typed in
                 ' txt_Empresa.
-                Dim empresafilial = servico.BuscarEmpresaFilial(Of EmpresaFilial)(Codigo_Empresa, CType(txt_Filial.Text, Integer))
+                Dim empresafilial = servico.BuscarEmpresaFilial(Of Mivorio.Empresarial.Dominio.Entidades.EmpresaFilial)(Codigo_Empresa, CType(txt_Filial.Text, Integer))
 
                 If Not IsDBNull(empresafilial) Then
                     lbl_Filial.Text = empresafilial.dsFilial

@@ -1,5 +1,6 @@
 Imports System.Data.SqlClient
 Imports ADODB
+Imports Ninject
 Imports dalroLor.FuncoesGenericasEnderecoEntrega
 Imports Mivorio.Empresarial
 Imports Mivorio.Empresarial.BD

@@ -200,7 +200,7 @@ Partial Public Class frm_Pedidos
             'Antes Limite de Crédito
             If Trim(lbl_UsuarioAutorizou_Credito.Text) = "" Then
                 If X_Exibir_Pendecia_Financeira Then
-                    If Get_Pendencias_Cliente(txt_FrPagto.Text, "DT_VENCIMENTO", "SEL_FINANCEIRO_TITULOS_ARECEBER_PESQUISA", txt_Cliente.Text, "CD_CLIENTE = " & txt_Cliente.Text & " AND VL_SALDO > 0") Then
+                    If Get_Pendencias_Cliente(txt_FrPagto.Text, "DT_VENCIMENTO", "SEL_FINANCEIRO_TITULOS_ARECEBER_PESQUISA", txt_Cliente.Text, "CD_CLIENTE = " & txt_Cliente.Text & " AND VL_SALDO > 0", True, True) Then
                         If MsgBox("DESEJA AUTORIZAR CRÉDITO/VENDA?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, My.Application.Info.Title) = MsgBoxResult.Yes Then
                             frm_Chamou = Me.Name
                             Centra_Pesquisa_Sem_Maximizar(frm_Autoriza_Credito)

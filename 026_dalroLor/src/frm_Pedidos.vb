@@ -18,6 +18,7 @@ Imports Mivorio.Empresarial.Entities.Faturamento.Pedidos
 Imports Mivorio.Empresarial.Repositorio.Materiais
 Imports Mivorio.Empresarial.Repositorio.Financeiro
 Imports Mivorio.Empresarial.Repositorio.Faturamentos
+Imports FormaPagamento = Mivorio.Empresarial.BD.Tabelas.FormaPagamento
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class frm_Pedidos

@@ -160,7 +160,7 @@ Partial Public Class frm_Pedidos_Balcao
 
             If X_Exibir_Dados_Estoque Then
                 Dim Ds_Estoque As New DataSet
-                Ds_Estoque = Get_Estoque_Produto(txt_Produto.Text, Variaveis.Codigo_Filial)
+                Ds_Estoque = Get_Estoque_Produto(txt_Produto.Text, Variaveis.Codigo_Filial, "")
                 If Ds_Estoque.Tables.Count > 0 Then
                     If Ds_Estoque.Tables(0).Rows.Count > 0 Then
                         lbl_Estoque.Text = "Estoque Disponível: " & Ds_Estoque.Tables(0).Rows(0).Item("NR_ESTOQUE").ToString & "   Pedidos Pendentes: " & Ds_Estoque.Tables(0).Rows(0).Item("NR_QUANTIDADE_PEDIDOS").ToString & "  Estoque Permitido: " & Format(Ds_Estoque.Tables(0).Rows(0).Item("NR_ESTOQUE").ToString - Ds_Estoque.Tables(0).Rows(0).Item("NR_QUANTIDADE_PEDIDOS").ToString, "#,#######0.0000000")

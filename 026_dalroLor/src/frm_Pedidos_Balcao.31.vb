@@ -426,7 +426,7 @@ Partial Public Class frm_Pedidos_Balcao
         Exit Sub
       End If
 
-      Call New PagamentoLancamentoServico(OrigemPagamento.Pedido, Enumeradores.TipoPagamento.Receber, txt_Codigo.Text).CopiarPagamentos(OrigemPagamento.NotaFiscal, CodLcto, False)
+      Call New PagamentoLancamentoServico(OrigemPagamento.Pedido, Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento.Receber, txt_Codigo.Text).CopiarPagamentos(OrigemPagamento.NotaFiscal, CodLcto, False)
 
       Call Loading_Fim(False)
       '

@@ -267,7 +267,7 @@ Partial Public Class frm_Pedidos_Balcao
                     Else
                         'SOLICITAÇÃO - 07/11/2017
                         If X_Exibir_Pendecia_Financeira = True Then
-                            If Get_Pendencias_Cliente(txt_FrPagto.Text, "DT_VENCIMENTO", "SEL_FINANCEIRO_TITULOS_ARECEBER_PESQUISA", txt_Cliente.Text, "CD_CLIENTE = " & CLng(txt_Cliente.Text) & " AND VL_SALDO > 0") = True Then
+                            If Get_Pendencias_Cliente(txt_FrPagto.Text, "DT_VENCIMENTO", "SEL_FINANCEIRO_TITULOS_ARECEBER_PESQUISA", txt_Cliente.Text, "CD_CLIENTE = " & CLng(txt_Cliente.Text) & " AND VL_SALDO > 0", True, True) = True Then
                                 If MsgBox("DESEJA AUTORIZAR CRÉDITO/VENDA?", vbQuestion + vbYesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then
                                     frm_Chamou = Me.Name
                                     Call Centra_Pesquisa_Sem_Maximizar(frm_Autoriza_Credito)

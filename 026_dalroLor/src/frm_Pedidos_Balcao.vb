@@ -18,6 +18,7 @@ Imports Mivorio.Empresarial.Negocios.Estoque
 Imports Mivorio.Empresarial.Negocios.ReformaTributaria
 Imports Mivorio.Empresarial.Negocios.Fcp
 Imports Mivorio.Empresarial.Entities.Faturamento.Parametros
+Imports FormaPagamento = Mivorio.Empresarial.BD.Tabelas.FormaPagamento
 
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _

@@ -104,7 +104,7 @@ Public Class frm_Pedidos_Conferencia_Entrega
                 Dim objectColor As System.Drawing.Color
                 objectColor = ColorTranslator.FromHtml("#D2FAD9")
 
-                For Linha = 0 To dgv_Produtos.RowCount - 1
+                For Linha As Integer = 0 To dgv_Produtos.RowCount - 1
                     If X_Ocultar_Conferido Then
                         dgv_Produtos.Rows(Linha).DefaultCellStyle.BackColor = Color.MistyRose
                     Else
@@ -301,7 +301,7 @@ Public Class frm_Pedidos_Conferencia_Entrega
                 Dim objectColor As System.Drawing.Color
                 objectColor = ColorTranslator.FromHtml("#D2FAD9")
 
-                For Linha = 0 To dgv_Produtos.RowCount - 1
+                For Linha As Integer = 0 To dgv_Produtos.RowCount - 1
 
                     If X_Ocultar_Conferido Then
                         dgv_Produtos.Rows(Linha).DefaultCellStyle.BackColor = Color.MistyRose

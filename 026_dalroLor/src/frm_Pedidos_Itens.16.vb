@@ -472,7 +472,7 @@ Partial Public Class frm_Pedidos_Itens
 
                     Get_Comissao_Cliente()
 
-                    txt_PrComissao.Text = Funcoes.Get_Comissao_Vendedor_Produto_Servico(txt_Vendedor.Text, txt_PrComissao.Text)
+                    txt_PrComissao.Text = Funcoes.Get_Comissao_Vendedor_Produto_Servico(txt_Vendedor.Text, txt_PrComissao.Text, False)
 
                     ' The payment-method index is applied only when no special condition was found
                     ' by Get_Condicao_Especial.

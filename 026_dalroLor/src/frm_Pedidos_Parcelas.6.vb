@@ -89,7 +89,7 @@ Partial Public Class frm_Pedidos_Parcelas
                 Case frm_Pedidos_Rapido.Name
                     X_Finalizacao = CType(Busca_Campo_Tabela(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "X_Finalizacao", "frm_Pedidos", "Status = '" & Texto_Sql(frm_Pedidos_Rapido.ed_Status.Text)), Boolean)
                     FrPgto = frm_Pedidos_Rapido.txt_FrPagto.Text
-                Case frm_PDV_Montagem.Name
+                Case frm_Pedidos_Balcao.Name
                     X_Finalizacao = CType(Busca_Campo_Tabela(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "X_Finalizacao", "frm_Pedidos", "Status = '" & Texto_Sql(frm_Pedidos_Balcao.txt_Status.Text)), Boolean)
                     FrPgto = frm_Pedidos_Balcao.txt_FrPagto.Text
             End Select
@@ -179,7 +179,7 @@ Partial Public Class frm_Pedidos_Parcelas
                         End If
                     End If
 
-                    If Me.frm_Chamou_Parcelas = frm_PDV_Montagem.Name Then
+                    If Me.frm_Chamou_Parcelas = frm_Pedidos_Balcao.Name Then
                         If CDbl(Me.ed_VlTotal.Text) <> CDbl(frm_Pedidos_Balcao.ed_VlTotalNF.Text) Then
                             MsgBox("Valor das parcelas não confere com o Valor Total do Pedido!", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, My.Application.Info.Title)
                             st_Status.Text = Nothing

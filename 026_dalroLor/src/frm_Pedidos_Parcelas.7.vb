@@ -359,8 +359,8 @@ Partial Public Class frm_Pedidos_Parcelas
                                     End If
 
                                     aux_Dia_Vcto = Calc_Vencimento
-                                    aux_Mes_Vcto = DatePart(DateInterval.Month, Dt_Vencimento)
-                                    aux_Ano_Vcto = DatePart(DateInterval.Year, Dt_Vencimento)
+                                    aux_Mes_Vcto = DatePart(DateInterval.Month, CDate(Dt_Vencimento))
+                                    aux_Ano_Vcto = DatePart(DateInterval.Year, CDate(Dt_Vencimento))
                                     Tot_Dias = DateTime.DaysInMonth(aux_Ano_Vcto, aux_Mes_Vcto)
 
                                     If aux_Dia_Vcto > Tot_Dias Then

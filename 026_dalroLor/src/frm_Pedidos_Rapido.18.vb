@@ -509,7 +509,7 @@ Partial Public Class frm_Pedidos_Rapido
             Call Loading_Inicia()
 
             ' BUSCA OS ITENS DO PEDIDO
-            Call Set_Data_Pesquisa(RetornarSqlConsultaGrid(Cod_Pedido), Donos_DataSet)
+            Call Set_Data_Pesquisa(RetornarSqlConsultaGrid(Cod_Pedido), Donos_DataSet, "SEL_PEDIDOS_ITENS")
 
             Donos_BindingSource.DataSource = Donos_DataSet
             ' Tables(0) is the first table Set_Data_Pesquisa puts in the DataSet.

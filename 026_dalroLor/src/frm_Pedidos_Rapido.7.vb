@@ -267,7 +267,7 @@ Partial Public Class frm_Pedidos_Rapido
             System.Windows.Forms.Application.DoEvents()
 
             '//Preenche os labels de descrição
-            Dim pagto = New PagamentoLancamentoServico(OrigemPagamento.Pedido, 4, Me.txt_Codigo.Text)
+            Dim pagto = New PagamentoLancamentoServico(Mivorio.Empresarial.Entities.Faturamento.OrigemPagamento.Pedido, 4, Me.txt_Codigo.Text)
 
             ' The payment service reads the order number from txt_Codigo, so that box must be
             ' filled first. Trim drops the joining space when there are no extra descriptions,

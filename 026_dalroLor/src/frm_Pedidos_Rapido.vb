@@ -16,6 +16,7 @@ Imports Mivorio.Empresarial.Design.ViewModels.Faturamentos
 Imports Mivorio.Empresarial.Entities.Faturamento.Parametros
 Imports Mivorio.Empresarial.Entities.Faturamento
 Imports Mivorio.Empresarial.Repositorio.Comum
+Imports FormaPagamento = Mivorio.Empresarial.BD.Tabelas.FormaPagamento
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frm_Pedidos_Rapido

@@ -27,8 +27,8 @@ Public Class frm_PesqCME_Mensagens
         Me.KeyPreview = True
         dgv_Mensagens = Grade(Me, "dgv_Mensagens")
         Dim Painel = Painel_Campos(Me, 80)
-        Linha(Painel, "CME", lbl_CME)
-        Linha(Painel, "Mensagem", txt_Mensagem, btn_Mensagem, lbl_Mensagem)
+        Linha_Tela(Painel, "CME", lbl_CME)
+        Linha_Tela(Painel, "Mensagem", txt_Mensagem, btn_Mensagem, lbl_Mensagem)
         Barra_Botoes(Me, btn_Adicionar, btn_Remover, New ToolStripSeparator, btn_Sair)
     End Sub
 

@@ -539,7 +539,7 @@ Partial Public Class frm_PesqMateriais_Gravar_Ordem_Compra_Itens
             ' most recent purchase in this branch and company.
             X_Retorno = "SELECT CD_MATERIAL, VL_UNITARIO FROM DBO.SEL_COMPRAS_COTACAO_ULTIMAS_COMPRAS WHERE (" & X_Restricao & ") AND (CD_FILIAL = " & Codigo_Filial & ") AND (CD_EMPRESA = " & Codigo_Empresa & ") ORDER BY DT_EMISSAO DESC"
 
-            _Retornou = Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst_Compras, X_Retorno)
+            Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst_Compras, X_Retorno)
             X_Retorno = String.Empty
 
             If Rst_Compras.RecordCount > 0 Then

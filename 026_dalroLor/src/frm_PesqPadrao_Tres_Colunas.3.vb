@@ -1412,19 +1412,19 @@ Partial Public Class frm_PesqPadrao_Tres_Colunas
                 ' the same transfer form.
                 Case "frmTransferenciaAlmoxarifado_Entrada"
 
-                    frmTransferenciaAlmoxarifado.txtAlmoxarifadoEntrada.Text = dgv_Pesquisa.CurrentRow.Cells("DS_CAMPO_HUM").Value
-                    frmTransferenciaAlmoxarifado.lblAlmoxarifadoEntrada.Text = dgv_Pesquisa.CurrentRow.Cells("DS_CAMPO_DOIS").Value
+                    frm_Materiais_Almoxarifado_Transferencias.txt_Almoxarifado_Entrada.Text = dgv_Pesquisa.CurrentRow.Cells("DS_CAMPO_HUM").Value
+                    frm_Materiais_Almoxarifado_Transferencias.lbl_Almoxarifado_Entrada.Text = dgv_Pesquisa.CurrentRow.Cells("DS_CAMPO_DOIS").Value
 
-                    Procedures.Provider_Erro(frm_Principal.ErrorProvider, frmTransferenciaAlmoxarifado.txtAlmoxarifadoEntrada, "", ErrorIconAlignment.MiddleLeft)
+                    Procedures.Provider_Erro(frm_Principal.ErrorProvider, frm_Materiais_Almoxarifado_Transferencias.txt_Almoxarifado_Entrada, "", ErrorIconAlignment.MiddleLeft)
 
                     SendKeys.Send("{TAB}")
 
                 Case "frmTransferenciaAlmoxarifado_Saida"
 
-                    frmTransferenciaAlmoxarifado.txtAlmoxarifadoSaida.Text = dgv_Pesquisa.CurrentRow.Cells("DS_CAMPO_HUM").Value
-                    frmTransferenciaAlmoxarifado.lblAlmoxarifadoSaida.Text = dgv_Pesquisa.CurrentRow.Cells("DS_CAMPO_DOIS").Value
+                    frm_Materiais_Almoxarifado_Transferencias.txt_Almoxarifado_Saida.Text = dgv_Pesquisa.CurrentRow.Cells("DS_CAMPO_HUM").Value
+                    frm_Materiais_Almoxarifado_Transferencias.lbl_Almoxarifado_Saida.Text = dgv_Pesquisa.CurrentRow.Cells("DS_CAMPO_DOIS").Value
 
-                    Procedures.Provider_Erro(frm_Principal.ErrorProvider, frmTransferenciaAlmoxarifado.txtAlmoxarifadoSaida, "", ErrorIconAlignment.MiddleLeft)
+                    Procedures.Provider_Erro(frm_Principal.ErrorProvider, frm_Materiais_Almoxarifado_Transferencias.txt_Almoxarifado_Saida, "", ErrorIconAlignment.MiddleLeft)
 
                     SendKeys.Send("{TAB}")
 

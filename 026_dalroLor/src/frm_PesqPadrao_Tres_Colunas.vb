@@ -109,7 +109,7 @@ Partial Public Class frm_PesqPadrao_Tres_Colunas
                         End Select
                     End If
 
-                    Dim usuarioAdministrador = New UsuarioRepositorio(Repositorio).ObterUsuario(Integer.Parse(Variaveis.Codigo_Usuario)).Administrador
+                    Dim usuarioAdministrador = New UsuarioRepositorio(Mivorio.Empresarial.DBO.RepositorioBaseEmpresarial.ObterInstancia).ObterUsuario(Integer.Parse(Variaveis.Codigo_Usuario)).Administrador
 
                     If Not usuarioAdministrador Then
                         Sql_Filtro += $" AND CD_EMPRESA = {Variaveis.Codigo_Empresa} AND CD_FILIAL = {Variaveis.Codigo_Filial}"

@@ -181,7 +181,7 @@ Partial Public Class frm_Pre_Venda
                                 Aliquota_CSLL = "0,00"
 
                                 Pr_Reducao_ICMS = "0,00"
-                                I = _materialRepositorio.BuscarCustoMedioMaterial(CInt(Rst_Itens.Fields("CD_MATERIAL").Value), Variaveis.Codigo_Empresa, Variaveis.Codigo_Filial)
+                                I = New Mivorio.Empresarial.Repositorio.Materiais.MaterialRepositorio(Mivorio.Empresarial.DBO.RepositorioBaseEmpresarial.ObterInstancia).BuscarCustoMedioMaterial(CInt(Rst_Itens.Fields("CD_MATERIAL").Value), Variaveis.Codigo_Empresa, Variaveis.Codigo_Filial)
 
                                 Get_Impostos(False, CStr(.Fields("CD_MATERIAL").Value))
 
@@ -223,7 +223,7 @@ Partial Public Class frm_Pre_Venda
                                 End If
                             End If
 
-                            servicoTributacao = New Mivorio.Empresarial.Negocios.Faturamento.BuscaGradeTributariaServico(IoC.Kernel.Get(Of Mivorio.Empresarial.BD.BancoContexto)(), OrigemPagamento.Pre_Venda, CInt(txt_Codigo.Text)).Buscar(CInt(Rst_Itens.Fields("CD_MATERIAL").Value))
+                            servicoTributacao = New Mivorio.Empresarial.Negocios.Faturamento.BuscaGradeTributariaServico(IoC.Kernel.Get(Of Mivorio.Empresarial.BD.BancoContexto)(), OrigemPagamento.Pre_Venda, CInt(txt_Codigo.Text), Nothing).Buscar(CInt(Rst_Itens.Fields("CD_MATERIAL").Value))
 
                             If Rst_Itens.Fields("X_SERVICO").Value = False Then
 
@@ -297,7 +297,7 @@ Partial Public Class frm_Pre_Venda
                         End While
                     End If
 
-                    _repositorioFaturamento.AtualizarObservacaoNota(UtilitarioTexto.RemoverAcentos(Str_Obs_Antes, Nothing), Cod_Lancamento)
+                    Call New Mivorio.Empresarial.Repositorio.Faturamentos.FaturamentoRepositorio(Mivorio.Empresarial.DBO.RepositorioBaseEmpresarial.ObterInstancia).AtualizarObservacaoNota(UtilitarioTexto.RemoverAcentos(Str_Obs_Antes, Nothing), Cod_Lancamento)
                     .Close()
                     Rst_Itens = Nothing
                     Rst_Obs = Nothing

@@ -1,4 +1,5 @@
 Imports ADODB
+Imports Ninject
 
 
 Imports Mivorio.Empresarial.BD
@@ -231,7 +232,7 @@ Partial Public Class frm_Pre_Venda_Itens
             _faturamentoConfiguracao = New Mivorio.Empresarial.Repositorio.Faturamentos.FaturamentoRepositorio(RepositorioBaseEmpresarial.ObterInstancia)
             _empresaRepositorio = New Mivorio.Empresarial.Repositorio.ConfiguracoesEmpresa.EmpresaRepositorio(RepositorioBaseEmpresarial.ObterInstancia)
             _materialRepositorio = New Mivorio.Empresarial.Repositorio.Materiais.MaterialRepositorio(RepositorioBaseEmpresarial.ObterInstancia)
-            _loteServico = New Mivorio.Empresarial.Negocios.Estoque.LoteServico(_contexto, RepositorioBaseEmpresarial.ObterInstancia(), Variaveis.Codigo_Empresa, Variaveis.Codigo_Filial, Mivorio.Empresarial.Negocios.Fcp.Enum.OrigemLancamento.PreVenda)
+            _loteServico = New Mivorio.Empresarial.Negocios.Estoque.LoteServico(Mivorio.Empresarial.Negocios.IoC.Kernel.Get(Of Mivorio.Empresarial.BD.BancoContexto)(), RepositorioBaseEmpresarial.ObterInstancia(), Variaveis.Codigo_Empresa, Variaveis.Codigo_Filial, Mivorio.Empresarial.Negocios.Fcp.Enum.OrigemLancamento.PreVenda)
 
             ' The company setting sets the initial state. DefinirCodigoLoteValidacaoProduto then
             ' enables or disables the lot field per product.

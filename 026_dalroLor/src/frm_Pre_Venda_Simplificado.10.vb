@@ -76,7 +76,8 @@ Partial Public Class frm_Pre_Venda_Simplificado
             End If
 
             ' Unlike the checks above, a duplicate product stops the save immediately.
-            If Not Verifica_Permite_Item_Duplicado(Me.lbl_ID.Text, Me.txt_Produto, "CD_PRODUTO", Me.dgv_Detalhamento, False) Then
+            Verifica_Permite_Item_Duplicado(Me.lbl_ID.Text, Me.txt_Produto, "CD_PRODUTO", Me.dgv_Detalhamento, False)
+            If frm_Principal.ErrorProvider.GetError(Me.txt_Produto) <> "" Then
                 MsgBox("Não é possível inserir itens duplicados. Favor Corrigir!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                 Seta_Foco_Erro(frm_Principal.ErrorProvider, Me)
                 Exit Sub

@@ -17,6 +17,7 @@ Imports Mivorio.Empresarial.Repositorio.Faturamentos
 Imports Mivorio.Empresarial.Repositorio.Materiais
 Imports Mivorio.Empresarial.UI
 Imports Mivorio.Empresarial.UI.Form_Base
+Imports FormaPagamento = Mivorio.Empresarial.BD.Tabelas.FormaPagamento
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frm_Pre_Venda_Simplificado

@@ -25,9 +25,9 @@ Public Class frm_Recalcula_Estoque
         Me.ClientSize = New Size(640, 200)
         Me.KeyPreview = True
         Dim Campos = Painel_Campos(Me)
-        Linha(Campos, "Filiais", txt_Filial, btn_Filial, lbl_Filial)
-        Linha(Campos, "Produtos (vazio: todos)", txt_Produto, btn_Produto, lbl_Produto)
-        Linha(Campos, "Progresso", prg_Recalculo)
+        Linha_Tela(Campos, "Filiais", txt_Filial, btn_Filial, lbl_Filial)
+        Linha_Tela(Campos, "Produtos (vazio: todos)", txt_Produto, btn_Produto, lbl_Produto)
+        Linha_Tela(Campos, "Progresso", prg_Recalculo)
         Barra_Botoes(Me, btn_Recalcular, New ToolStripSeparator, btn_Sair)
     End Sub
 

@@ -69,7 +69,7 @@ Partial Public Class frm_Rel_Armamentos_Mapas
     ''' </summary>
     Public Shared geraCustos As Integer = 0
     Dim _entidadeRepositorio As New Mivorio.Empresarial.Repositorio.Cadastros.EntidadeRepositorio
-    Dim _filialRepositorio As New Mivorio.Empresarial.Repositorio.FilialRepositorio.FilialRepositorio
+    Dim _filialRepositorio As New Mivorio.Empresarial.Repositorio.FilialRepositorio.FilialRepositorio(Mivorio.Empresarial.DBO.RepositorioBaseEmpresarial.ObterInstancia)
     ''' <summary>
     ''' This field has no initializer, so it stays Nothing until assigned. Calling a member on it
     ''' before then raises NullReferenceException.

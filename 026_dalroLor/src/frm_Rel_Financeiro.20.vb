@@ -407,7 +407,7 @@ Partial Public Class frm_Rel_Financeiro
                     frm_Principal.st_Status.Text = "Aguarde... Gerando Dados Do Contas a Receber."
                     Application.DoEvents()
 
-                    NewCon = ConexaoBd.CnBanco()
+                    NewCon = ConexaoBd.CnBanco
 
                     'Os titulos dos lançamentos diários nao podem ser considerados de fato, pois quando são "baixados"
                     'no contas receber através dos lançamentos diários nao cairão um pagamento também no contas receber.
@@ -428,7 +428,7 @@ Partial Public Class frm_Rel_Financeiro
                     ' VL_PARCELA equal to VL_PAGAMENTO, so each entry shows as a single fully paid
                     ' installment. 'CD' marks their origin apart from 'CR'. Both column lists pair
                     ' by position, and here CD_CONTA_CONTABIL precedes CD_CLIENTE on both sides.
-                    NewCon = ConexaoBd.CnBanco()
+                    NewCon = ConexaoBd.CnBanco
 
                     'Os titulos dos lançamentos diários nao podem ser considerados de fato, pois quando são "baixados"
                     'no contas receber através dos lançamentos diários nao cairão um pagamento também no contas receber.
@@ -447,7 +447,7 @@ Partial Public Class frm_Rel_Financeiro
                         Application.DoEvents()
 
                         Dim NewCon01 As Connection
-                        NewCon01 = ConexaoBd.CnBanco()
+                        NewCon01 = ConexaoBd.CnBanco
                         ' Sql carries a date range only when the report is "Pgtos. Receb.". For
                         ' any other report reaching this insert, rows are limited by the remaining
                         ' filters alone. CD_CLIENTE lands in CD_ENTIDADE and DT_RECEBIMENTO in
@@ -468,7 +468,7 @@ Partial Public Class frm_Rel_Financeiro
                             Dim comando_sql_diarios As Connection
 
 
-                            comando_sql_diarios = ConexaoBd.CnBanco()
+                            comando_sql_diarios = ConexaoBd.CnBanco
 
                             comando_sql_diarios.Execute("INSERT INTO DBO.TMP_FINANCEIRO_PAGAMENTOS_RECEBIMENTOS(CD_USUARIO,          CD_LANCAMENTO, CD_ITEM, CD_MOEDA,  DS_MOEDA,      CD_CARTEIRA, DS_CARTEIRA,   CD_FORMA_PAGAMENTO, DS_FORMA_PAGAMENTO, NR_PARCELA, CD_EMPRESA, CD_FILIAL, CD_CONTA_CONTABIL, CD_ENTIDADE, CD_CONTA_CORRENTE, DT_EMISSAO, DT_VENCIMENTO, DT_PAGAMENTO_RECEBIMENTO, DS_REFERENTE,  DS_ORIGEM, NR_DOCUMENTO, NR_PARCELAS, VL_PARCELA,   VL_PAGAMENTO, NR_CHEQUE, CD_HISTORICO, VL_MULTA, VL_DESCONTO, DS_SITUACAO) " &
                                       "SELECT 	                                        " & Codigo_Usuario &
@@ -535,7 +535,7 @@ Partial Public Class frm_Rel_Financeiro
                             $"FROM SRE_FINANCEIRO_RECEBIMENTOS_TRANSFERENCIAS WHERE {filtrosTransferencia} "
 
                             Dim conLctoTransf As Connection
-                            conLctoTransf = ConexaoBd.CnBanco()
+                            conLctoTransf = ConexaoBd.CnBanco
                             conLctoTransf.Execute(sqlTransferencias)
 
                             sqlTransferencias = ""
@@ -559,7 +559,7 @@ Partial Public Class frm_Rel_Financeiro
                                                 " AND CD_ORIGEM_CUSTO = 6) GROUP BY CD_LANCAMENTO_CUSTO, CD_ORIGEM_CUSTO, CD_ITEM_CUSTO, CD_CENTRO_CUSTO, DT_LANCAMENTO_CUSTO, DT_COMPETENCIA, PR_DESDOBRADO, VL_DESDOBRADO, CD_CONTA_GERENCIAL"
 
                             Dim conCentroCusto As Connection
-                            conCentroCusto = ConexaoBd.CnBanco()
+                            conCentroCusto = ConexaoBd.CnBanco
                             conCentroCusto.Execute(sqlTransferencias)
                             sqlTransferencias = ""
 
@@ -591,7 +591,7 @@ Partial Public Class frm_Rel_Financeiro
                         ' The GROUP BY over every selected column folds them back to one row per
                         ' title, installment and CD_ID_BAIXA. The split amounts themselves go to
                         ' TMP_REL_CUSTOS_DESDOBRADOS.
-                        NewCon = ConexaoBd.CnBanco()
+                        NewCon = ConexaoBd.CnBanco
 
                         'Esta consulta será executada apenas com base na tabela de custos desdobrados do contas a receber e títulos em aberto.
                         'Os dados dessa consulta serão inseridos na tmp que será a tabela de base do relatório
@@ -660,7 +660,7 @@ Partial Public Class frm_Rel_Financeiro
                             $"FROM SRE_FINANCEIRO_RECEBIMENTOS_TRANSFERENCIAS WHERE {filtrosTransferencia} "
 
                             Dim conLctoTransf As Connection
-                            conLctoTransf = ConexaoBd.CnBanco()
+                            conLctoTransf = ConexaoBd.CnBanco
                             conLctoTransf.Execute(sqlTransferencias)
 
                             sqlTransferencias = ""
@@ -676,7 +676,7 @@ Partial Public Class frm_Rel_Financeiro
                                                 " AND CD_ORIGEM_CUSTO = 6) GROUP BY CD_LANCAMENTO_CUSTO, CD_ORIGEM_CUSTO, CD_ITEM_CUSTO, CD_CENTRO_CUSTO, DT_LANCAMENTO_CUSTO, DT_COMPETENCIA, PR_DESDOBRADO, VL_DESDOBRADO, CD_CONTA_GERENCIAL"
 
                             Dim conCentroCusto As Connection
-                            conCentroCusto = ConexaoBd.CnBanco()
+                            conCentroCusto = ConexaoBd.CnBanco
                             conCentroCusto.Execute(sqlTransferencias)
                             sqlTransferencias = ""
 
@@ -700,7 +700,7 @@ Partial Public Class frm_Rel_Financeiro
                               " GROUP BY CD_LANCAMENTO, CD_ITEM, CD_EMPRESA, CD_FILIAL, CD_CONTA_CONTABIL, CD_CLIENTE,  CD_CONTA_CORRENTE, DT_EMISSAO, DT_VENCIMENTO, DT_RECEBIMENTO, DS_REFERENTE, NR_DOCUMENTO, VL_PAGAMENTO, VL_PAGAMENTO, NR_CHEQUE, CD_HISTORICO, VL_MULTA, CD_ORIGEM_CUSTO"
 
                             Dim conLctoDiarios As Connection
-                            conLctoDiarios = ConexaoBd.CnBanco()
+                            conLctoDiarios = ConexaoBd.CnBanco
                             conLctoDiarios.Execute(sqlLctoDiario)
 
                             sqlLctoDiario = ""
@@ -715,7 +715,7 @@ Partial Public Class frm_Rel_Financeiro
                               "GROUP BY CD_LANCAMENTO_CUSTO, CD_ORIGEM_CUSTO, CD_ITEM_CUSTO, CD_CENTRO_CUSTO, DT_LANCAMENTO_CUSTO, DT_COMPETENCIA, PR_DESDOBRADO, VL_DESDOBRADO, CD_CONTA_GERENCIAL, CD_VEICULO, CD_OBRA"
 
                             Dim conCustoDiario As Connection
-                            conCustoDiario = ConexaoBd.CnBanco()
+                            conCustoDiario = ConexaoBd.CnBanco
                             conCustoDiario.Execute(custoDesdobradoLD)
                             custoDesdobradoLD = ""
 

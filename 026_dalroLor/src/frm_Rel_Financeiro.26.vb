@@ -4,7 +4,6 @@ Imports Microsoft.Office.Interop.Excel.XlListObjectSourceType
 Imports Microsoft.Office.Interop.Excel.XlYesNoGuess
 Imports Microsoft.Office.Interop.Excel.XlEndStyleCap
 Imports Microsoft.Office.Interop.Excel.XlTableStyleElementType
-Imports System.IO.File
 Imports Microsoft.Office.Interop.Excel
 Imports Mivorio.Empresarial.Utilitarios
 Imports Mivorio.Empresarial.TalsaRo

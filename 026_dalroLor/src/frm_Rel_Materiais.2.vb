@@ -21,7 +21,7 @@ Partial Public Class frm_Rel_Materiais
     Private TOrder As New TabOrderManager(Me)
 
     Private _entidadeRepositorio As New EntidadeRepositorio
-    Private _filialRepositorio As New Mivorio.Empresarial.Repositorio.FilialRepositorio.FilialRepositorio
+    Private _filialRepositorio As New Mivorio.Empresarial.Repositorio.FilialRepositorio.FilialRepositorio(Mivorio.Empresarial.DBO.RepositorioBaseEmpresarial.ObterInstancia)
 
     ''' <summary>
     ''' Shared, so one value serves every instance of this form and outlives each form.

@@ -26,7 +26,7 @@ Partial Public Class frm_Rel_Materiais_Estoque_Geral_Compras_Faturamento
     ''' </summary>
     Dim TOrder As nMivorio.TabOrder.TabOrderManager = New nMivorio.TabOrder.TabOrderManager(Me)
     Private _entidadeRepositorio As EntidadeRepositorio = New EntidadeRepositorio
-    Private _filialRepositorio As FilialRepositorio = New FilialRepositorio
+    Private _filialRepositorio As FilialRepositorio = New FilialRepositorio(Mivorio.Empresarial.DBO.RepositorioBaseEmpresarial.ObterInstancia)
     Private _contexto As BancoContexto
 
 #End Region

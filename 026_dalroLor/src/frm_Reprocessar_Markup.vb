@@ -32,13 +32,13 @@ Public Class frm_Reprocessar_Markup
         Me.AcceptButton = btn_Confirmar
         Me.CancelButton = btn_Cancelar
         Dim Painel = Painel_Campos(Me)
-        Linha(Painel, "Produto", lbl_Produto)
-        Linha(Painel, "Valor de Venda Atual", lbl_Venda_Atual)
-        Linha(Painel, "Custo / Última Compra", lbl_Custo)
-        Linha(Painel, "% Lucro / Desp. / ICMS / PIS-COFINS", lbl_Percentuais)
-        Linha(Painel, "Novo Valor de Venda", txt_Vl_Markup)
-        Linha(Painel, "Novo Valor Mínimo", txt_Vl_Minimo)
-        Linha(Painel, "", btn_Confirmar, btn_Cancelar)
+        Linha_Tela(Painel, "Produto", lbl_Produto)
+        Linha_Tela(Painel, "Valor de Venda Atual", lbl_Venda_Atual)
+        Linha_Tela(Painel, "Custo / Última Compra", lbl_Custo)
+        Linha_Tela(Painel, "% Lucro / Desp. / ICMS / PIS-COFINS", lbl_Percentuais)
+        Linha_Tela(Painel, "Novo Valor de Venda", txt_Vl_Markup)
+        Linha_Tela(Painel, "Novo Valor Mínimo", txt_Vl_Minimo)
+        Linha_Tela(Painel, "", btn_Confirmar, btn_Cancelar)
     End Sub
 
     Private Function Campo(ByVal Indice As Integer) As String

@@ -181,7 +181,7 @@ Partial Public Class frm_Requisicao_Itens
                 Dim ds_Estoque As New DataSet
                 ' This uses the product code set from CD_MATERIAL above. If that field was not
                 ' numeric, it looks up stock for the product already in the box.
-                ds_Estoque = Funcoes.Get_Estoque_Produto(txt_Produto.Text, Codigo_Filial)
+                ds_Estoque = Funcoes.Get_Estoque_Produto(txt_Produto.Text, Codigo_Filial, "")
                 If ds_Estoque.Tables.Count > 0 Then
                     If ds_Estoque.Tables(0).Rows.Count > 0 Then
                         ' Only the first row is used. Permitted stock is available minus pending,

@@ -16,6 +16,13 @@ Partial Public Class frm_Requisicao_Simplificada
         HoraDataCompleta = 4
     End Enum
 
+    ' Commands of Controla_Botoes: 1 new record, 3 edit, 4 read-only after saving, locating or cancelling.
+    Private Enum eCtrlBotoes As Byte
+        Novo = 1
+        Alterar = 3
+        Cancelar = 4
+    End Enum
+
 
     Private Sub Carrega_Configuracoes_Filial()
 

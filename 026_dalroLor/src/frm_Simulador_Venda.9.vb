@@ -4,6 +4,7 @@ Imports Mivorio.Empresarial.Negocios.Cadastro.Produto
 Imports Mivorio.Empresarial.Negocios.Estoque.TabelaPreco
 Imports System.ComponentModel
 Imports Mivorio.Empresarial.Entities.Estoque.TabelaPreco
+Imports TabelaPreco = Mivorio.Empresarial.BD.Tabelas.Estoque.TabelaPreco.TabelaPreco
 
 Partial Public Class frm_Simulador_Venda
     Inherits System.Windows.Forms.Form

@@ -231,7 +231,7 @@ Partial Public Class frm_Tabela_Precos_Manutencao
         ' and item.
         If e.ColumnIndex = 24 AndAlso cmb_Campos.Text = "VALOR MARGEM" Then
 
-            For linha = 0 To dgv_Pesquisa.RowCount - 1
+            For linha As Integer = 0 To dgv_Pesquisa.RowCount - 1
 
                 Dim custo As Decimal = New MaterialRepositorio(RepositorioBaseEmpresarial.ObterInstancia).ObterValorCustoTabelaPrecoMaterial(CInt(dgv_Pesquisa.Rows(linha).Cells("CD_TABELA_PRECO").Value), CInt(dgv_Pesquisa.Rows(linha).Cells("CD_ITEM").Value))
                 ' Unit price is cost plus margin percent. Example: cost 80 and margin 25 give 80 *

@@ -33,7 +33,7 @@ Partial Public Module Funcoes
     ''' returns an empty DataSet with no tables, so callers must check for tables before reading
     ''' rows.
     ''' </summary>
-    Public Function Get_Grade_Tributaria(ByVal Formulario As Form, ByVal Cod_Filial_Destino As String, ByVal Cod_Entidade As String, ByVal Cod_Produto As String, ByVal Ds_UF_Entidade As String, ByVal X_Entrada As Boolean, ByVal Nr_Tipo_Documento As Long, ByVal Nr_Outras_Transacoes As Long) As DataSet
+    Public Function Get_Grade_Tributaria(ByVal Formulario As Form, ByVal Cod_Filial_Destino As String, ByVal Cod_Entidade As String, ByVal Cod_Produto As String, ByVal Ds_UF_Entidade As String, ByVal X_Entrada As Boolean, ByVal Nr_Tipo_Documento As Long, Optional ByVal Nr_Outras_Transacoes As Long = 0) As DataSet
         Dim Ds_Grade_Tributaria As New DataSet
 
         Try
@@ -228,13 +228,19 @@ Partial Public Module Funcoes
         ' When the list was never loaded, the result is DBNull.Value, the same as "not found".
         If IsNothing(Variaveis.Lista_Inscricao_Substituto_Tributario_Filial) Then Return Str_IE_ST
 
-        Dim Linq_Inscricao_ST_Filial = From Incricao_ST In Variaveis.Lista_Inscricao_Substituto_Tributario_Filial
-                                       Where Incricao_ST.Cd_Entidade = Cd_Entidade _
-                                       And Incricao_ST.Cd_Empresa = Cd_Empresa _
-                                       And Incricao_ST.Cd_Filial = Cd_Filial
+        ' The branch's ST registrations are kept per state; the one used is the registration in
+        ' the entity's state (SEL_ENTIDADES.CD_ESTADO).
+        Dim Estado_Entidade As Object = Busca_Valor_Parametros("SELECT CD_ESTADO FROM DBO.SEL_ENTIDADES WHERE CD_ENTIDADE = ?", Cd_Entidade)
+        If Not IsNumeric(Estado_Entidade) Then Return Str_IE_ST
+        Dim Cd_Estado_Entidade As Integer = CInt(Estado_Entidade)
 
-        ' A match must agree on entity, company and branch. Only the first match is used if there
-        ' are several.
+        Dim Linq_Inscricao_ST_Filial = (From Incricao_ST In Variaveis.Lista_Inscricao_Substituto_Tributario_Filial
+                                        Where Incricao_ST.Cd_Estado = Cd_Estado_Entidade _
+                                        And Incricao_ST.Cd_Empresa = Cd_Empresa _
+                                        And Incricao_ST.Cd_Filial = Cd_Filial).ToList()
+
+        ' A match must agree on the entity's state, company and branch. Only the first match is
+        ' used if there are several.
         If Linq_Inscricao_ST_Filial.Count > 0 Then
             Str_IE_ST = Linq_Inscricao_ST_Filial(0).Nr_IE
         End If
