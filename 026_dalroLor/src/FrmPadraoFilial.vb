@@ -36,7 +36,7 @@ Public MustInherit Class Padrao_Filial
         Try
             Dim Filiais As DataTable = Tabela_Recordset(Executar_Consulta(
                 "SELECT F.CD_FILIAL, F.DS_FILIAL, P." & Campo_Padrao & " FROM DBO.TBL_EMPRESAS_FILIAIS AS F " &
-                "LEFT JOIN DBO." & Tabela & " AS P ON P.CD_EMPRESA = F.CD_EMPRESA AND P.CD_FILIAL = F.CD_FILIAL AND P." & Campo_Chave & " = ? " &
+                "LEFT JOIN DBO." & Tabela & " AS P ON P.CD_FILIAL = F.CD_FILIAL AND P." & Campo_Chave & " = ? " &
                 "WHERE F.CD_EMPRESA = ? ORDER BY F.CD_FILIAL", Valor_Chave, CLng(Codigo_Empresa)))
             dgv_Filiais.DataSource = Filiais
             dgv_Filiais.Columns("CD_FILIAL").ReadOnly = True
@@ -50,12 +50,13 @@ Public MustInherit Class Padrao_Filial
         Try
             dgv_Filiais.EndEdit()
             If Not Transacao_Iniciar(Me) Then Exit Sub
-            Executar_Consulta("DELETE FROM DBO." & Tabela & " WHERE " & Campo_Chave & " = ? AND CD_EMPRESA = ?", Valor_Chave, CLng(Codigo_Empresa))
+            Executar_Consulta("DELETE FROM DBO." & Tabela & " WHERE " & Campo_Chave & " = ? AND CD_FILIAL IN (SELECT CD_FILIAL FROM DBO.TBL_EMPRESAS_FILIAIS WHERE CD_EMPRESA = ?)",
+                              Valor_Chave, CLng(Codigo_Empresa))
             For Each Linha As DataGridViewRow In dgv_Filiais.Rows
                 Dim Codigo = Linha.Cells(Campo_Padrao).Value
                 If Not IsNumeric(Codigo) Then Continue For
-                Executar_Consulta("INSERT INTO DBO." & Tabela & " (" & Campo_Chave & ", CD_EMPRESA, CD_FILIAL, " & Campo_Padrao & ", CD_USUARIO, DT_ATUALIZACAO) " &
-                                  "VALUES (?, ?, ?, ?, ?, GETDATE())", Valor_Chave, CLng(Codigo_Empresa), CLng(Linha.Cells("CD_FILIAL").Value), CLng(Codigo), CLng(Codigo_Usuario))
+                Executar_Consulta("INSERT INTO DBO." & Tabela & " (" & Campo_Chave & ", CD_FILIAL, " & Campo_Padrao & ") VALUES (?, ?, ?)",
+                                  Valor_Chave, CLng(Linha.Cells("CD_FILIAL").Value), CLng(Codigo))
             Next
             If Not Transacao_Finalizar(Me) Then Exit Sub
             MsgBox("Gravação Concluída com Sucesso.", MsgBoxStyle.Information, My.Application.Info.Title)

@@ -8,7 +8,7 @@ Partial Public Class Mivorio_Tributario
     ''' X_Exportacao_Unica controls only whether the success message box is shown. The database
     ''' update happens either way.
     ''' </summary>
-    Sub LctoFisSai_Faturamento(ByVal Cd_Lancamento As Integer, ByVal X_Exportacao_Unica As Boolean)
+    Sub LctoFisSai_Faturamento(ByVal Cd_Lancamento As Integer, ByVal X_Exportacao_Unica As Boolean, Optional ByVal X_Integracao_WebService As Boolean = True)
 
         'Descrição: Exportação do Lançamento Fiscal de Saídas
 

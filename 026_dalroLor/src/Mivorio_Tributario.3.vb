@@ -8,7 +8,7 @@ Partial Public Class Mivorio_Tributario
 
 #Region "Lancamentos Contabeis"
     Public Sub LctoCtb_Lancamentos_Diarios(ByVal Codigo_Lancamento As Integer, _
-                                           ByVal X_Exportacao_Unica As Boolean)
+                                           ByVal X_Exportacao_Unica As Boolean, Optional ByVal X_Integracao_WebService As Boolean = True)
         Dim XmlString As String
         ' The writer overwrites this fixed file on every call. The file only carries the XML until
         ' it is parsed below.

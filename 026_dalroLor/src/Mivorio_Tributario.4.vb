@@ -8,7 +8,7 @@ Imports ADODB
 
 Partial Public Class Mivorio_Tributario
 
-    Public Sub LctoCtb_Lancamentos_Diarios_Transferencias(ByVal Codigo_Lancamento As Integer, ByVal X_Exportacao_Unica As Boolean)
+    Public Sub LctoCtb_Lancamentos_Diarios_Transferencias(ByVal Codigo_Lancamento As Integer, ByVal X_Exportacao_Unica As Boolean, Optional ByVal X_Integracao_WebService As Boolean = True)
 
         ' The writer is declared outside the Try so the Catch can close it. Creating it overwrites
         ' any earlier FatoFinanceiro.xml.

@@ -671,7 +671,7 @@ Partial Public Class Mivorio_Tributario
             Rst_Reg_Analitico_Icms = Nothing
 
             Dim C_Arquivo As String = ""
-            Dim Xml_Arquivo As Xml.XmlDocument
+            Dim Xml_Arquivo As System.Xml.XmlDocument
             ' The file is read back and parsed so the service receives an XmlNode. The writer's
             ' UTF8 encoding puts a byte-order mark at the start, and File.OpenText detects and
             ' drops it, so LoadXml sees the declaration first.

@@ -317,4 +317,97 @@ Partial Public Module Funcoes
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The technical sheet's total cost (sum of VL_CUSTO of the material's TBL_MATERIAIS_FICHA_TECNICA
+    ''' rows) into the caller's total field; 0 for a material with no sheet.
+    ''' </summary>
+    Public Sub Calcula_Custo_Total(ByVal Cod_Material As String, ByRef Vl_Custo_Total As String)
+        Try
+            If Not IsNumeric(Cod_Material) Then
+                Vl_Custo_Total = Format(0, "#,##0.00")
+                Exit Sub
+            End If
+
+            Dim Rs As ADODB.Recordset = Executar_Consulta("SELECT ISNULL(SUM(VL_CUSTO), 0) AS VL_CUSTO FROM DBO.TBL_MATERIAIS_FICHA_TECNICA WHERE CD_MATERIAL = ?", CLng(Cod_Material))
+            Vl_Custo_Total = Format(CDbl(Rs.Fields("VL_CUSTO").Value), "#,##0.00")
+            Rs.Close()
+        Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, "", Nothing)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Sales invoice (TBL_NOTAS_FATURAMENTO) of one or more orders: the header takes the first
+    ''' order's client, wallet, payment, freight, seller, carriers, work and notes, the items of all
+    ''' the orders follow in order with their taxes calculated (Regra_Calculo_Impostos), then
+    ''' SP_TOTAL_NOTAS_FATURAMENTO. The caller holds the transaction. Returns the invoice's code.
+    ''' </summary>
+    Public Function Gerar_Nota_Venda_Pedidos(ByVal Form As Form, ByVal Pedidos As IList(Of Long)) As Long
+        Executar_Consulta("INSERT INTO DBO.TBL_NOTAS_FATURAMENTO (CD_USUARIO, CD_USUARIOAT, CD_EMPRESA, CD_FILIAL, CD_CLIENTE, CD_STATUS, CD_CARTEIRA, CD_FORMA_PAGAMENTO, " &
+                          "CD_FRETE, CD_VENDEDOR, CD_TRANSPORTADOR, CD_TRANSPORTADOR_REDESPACHO, CD_OBRA, CD_PEDIDO, DT_EMISSAO, DT_COMPETENCIA, DT_CADASTRO, DT_ATUALIZACAO, DS_OBS) " &
+                          "SELECT ?, ?, CD_EMPRESA, CD_FILIAL, CD_CLIENTE, 1, CD_CARTEIRA, CD_FORMA_PAGAMENTO, CD_FRETE, CD_VENDEDOR, CD_TRANSPORTADOR, CD_TRANSPORTADOR_REDESPACHO, CD_OBRA, " &
+                          "CD_PEDIDO, CONVERT(DATE, GETDATE()), CONVERT(DATE, GETDATE()), GETDATE(), GETDATE(), DS_OBS FROM DBO.TBL_PEDIDOS WHERE CD_PEDIDO = ?",
+                          CLng(Codigo_Usuario), CLng(Codigo_Usuario), Pedidos(0))
+        Dim Num_Fatura As Long = Busca_Identity("TBL_NOTAS_FATURAMENTO")
+
+        Dim Item As Long = 0
+        For Each Pedido In Pedidos
+            Dim Itens As DataTable = Tabela_Recordset(Executar_Consulta("SELECT CD_ID FROM DBO.TBL_PEDIDOS_ITENS WHERE CD_PEDIDO = ? ORDER BY CD_ITEM", Pedido))
+            For Each Linha As DataRow In Itens.Rows
+                Item += 1
+                Executar_Consulta("INSERT INTO DBO.TBL_NOTAS_FATURAMENTO_ITENS (CD_LANCAMENTO, CD_ITEM, CD_VENDEDOR, CD_MATERIAL, CD_USUARIO, CD_USUARIOAT, CD_CME, CD_TABELA_PRECO, " &
+                                  "PR_COMISSAO, CD_LOTE, CD_ALMOXARIFADO, NR_QUANTIDADE, NR_QUANTIDADE_ENTREGUE, AL_ICMS, AL_IPI, PR_REDUCAO, VL_UNITARIO, VL_TOTAL, VL_DESCONTO_ITEM, " &
+                                  "PR_DESCONTO, DS_MATERIAL, DS_UNIDADE, DS_INFO_ADICIONAL_NFE, DT_ATUALIZACAO) " &
+                                  "SELECT ?, ?, CD_VENDEDOR, CD_MATERIAL, ?, ?, CD_CME, CD_TABELA_PRECO, PR_COMISSAO, CD_LOTE, CD_ALMOXARIFADO, NR_QUANTIDADE, NR_QUANTIDADE, AL_ICMS, AL_IPI, " &
+                                  "PR_REDUCAO, VL_UNITARIO, VL_TOTAL, VL_DESCONTO, PR_DESCONTO, DS_MATERIAL, DS_UNIDADE, DS_OBS, GETDATE() FROM DBO.TBL_PEDIDOS_ITENS WHERE CD_ID = ?",
+                                  Num_Fatura, Item, CLng(Codigo_Usuario), CLng(Codigo_Usuario), CLng(Linha("CD_ID")))
+                Regra_Calculo_Impostos(Form, Num_Fatura, Item, 1)
+            Next
+        Next
+
+        Executar_Consulta("EXEC DBO.SP_TOTAL_NOTAS_FATURAMENTO ?", Num_Fatura)
+        Return Num_Fatura
+    End Function
+
+    ''' <summary>
+    ''' Other-operations invoice (TBL_NOTAS_EMITIDAS) of one or more orders, of the document type
+    ''' given (its wallet and payment when given, else the first order's): header from the first
+    ''' order, with Obs added to its notes, and the items of all the orders. The caller holds the
+    ''' transaction and then totals the note. Returns the note's code.
+    ''' </summary>
+    Public Function Gerar_Nota_Outras_Pedidos(ByVal Pedidos As IList(Of Long), ByVal Tipo_Documento As Long, ByVal Carteira As Object, ByVal Forma_Pagamento As Object, ByVal Obs As String) As Long
+        Executar_Consulta("INSERT INTO DBO.TBL_NOTAS_EMITIDAS (CD_EMPRESA, CD_FILIAL, CD_ENTIDADE, CD_ORIGEM_DADOS, CD_STATUS, CD_TIPODOCUMENTO, CD_CARTEIRA, CD_FORMA_PAGAMENTO, " &
+                          "CD_FRETE, CD_VENDEDOR, CD_PEDIDO, CD_USUARIO, CD_USUARIOAT, DT_EMISSAO, DT_LANCAMENTO, DT_CADASTRO, DT_ATUALIZACAO, DS_OBS) " &
+                          "SELECT CD_EMPRESA, CD_FILIAL, CD_CLIENTE, 3, 1, ?, ISNULL(?, CD_CARTEIRA), ISNULL(?, CD_FORMA_PAGAMENTO), CD_FRETE, CD_VENDEDOR, CD_PEDIDO, ?, ?, " &
+                          "CONVERT(DATE, GETDATE()), CONVERT(DATE, GETDATE()), GETDATE(), GETDATE(), LTRIM(ISNULL(DS_OBS, '') + ' ' + ?) FROM DBO.TBL_PEDIDOS WHERE CD_PEDIDO = ?",
+                          Tipo_Documento, If(IsNumeric(Carteira), CObj(CLng(Carteira)), DBNull.Value), If(IsNumeric(Forma_Pagamento), CObj(CLng(Forma_Pagamento)), DBNull.Value),
+                          CLng(Codigo_Usuario), CLng(Codigo_Usuario), Obs, Pedidos(0))
+        Dim Nr_Nota As Long = Busca_Identity("TBL_NOTAS_EMITIDAS")
+
+        Dim Item As Long = 0
+        For Each Pedido In Pedidos
+            Dim Itens As DataTable = Tabela_Recordset(Executar_Consulta("SELECT CD_ID FROM DBO.TBL_PEDIDOS_ITENS WHERE CD_PEDIDO = ? ORDER BY CD_ITEM", Pedido))
+            For Each Linha As DataRow In Itens.Rows
+                Item += 1
+                Executar_Consulta("INSERT INTO DBO.TBL_NOTAS_EMITIDAS_ITENS (CD_NOTA, CD_ITEM, CD_VENDEDOR, CD_MATERIAL, CD_USUARIO, CD_USUARIOAT, CD_CME, DS_CME, PR_COMISSAO, " &
+                                  "CD_TIPO_EMBALAGEM, CD_LOTE, NR_QUANTIDADE, AL_ICMS, Al_ICMS_SUBST, AL_MARGEM_SUBST, PR_REDUCAO, AL_IPI, VL_UNITARIO, VL_TOTAL, VL_DESCONTO_ITEM, " &
+                                  "PR_DESCONTO, DS_MATERIAL, DS_UNIDADE, CD_ALMOXARIFADO, DS_INFO_ADICIONAL_NFE, DT_ATUALIZACAO) " &
+                                  "SELECT ?, ?, CD_VENDEDOR, CD_MATERIAL, ?, ?, CD_CME, DS_CME, PR_COMISSAO, CD_TIPO_EMBALAGEM, CD_LOTE, NR_QUANTIDADE, ISNULL(AL_ICMS, 0), " &
+                                  "ISNULL(Al_ICMS_SUBST, 0), ISNULL(AL_MARGEM_SUBST, 0), ISNULL(PR_REDUCAO, 0), AL_IPI, VL_UNITARIO, VL_TOTAL, VL_DESCONTO, PR_DESCONTO, DS_MATERIAL, " &
+                                  "DS_UNIDADE, CD_ALMOXARIFADO, DS_OBS, GETDATE() FROM DBO.TBL_PEDIDOS_ITENS WHERE CD_ID = ?",
+                                  Nr_Nota, Item, CLng(Codigo_Usuario), CLng(Codigo_Usuario), CLng(Linha("CD_ID")))
+            Next
+        Next
+
+        Return Nr_Nota
+    End Function
+
+    ''' <summary>The finalization status (TBL_STATUS_GLOBAL.X_FINALIZACAO) that an invoiced order takes, "" when none is configured.</summary>
+    Public Function Status_Finalizacao_Pedido() As String
+        Dim Rs As ADODB.Recordset = Executar_Consulta("SELECT TOP 1 CD_STATUS FROM DBO.TBL_STATUS_GLOBAL WHERE X_FINALIZACAO = 1")
+        Dim Status As String = If(Rs.EOF, "", Convert.ToString(Rs.Fields("CD_STATUS").Value))
+        Rs.Close()
+        Return Status
+    End Function
+
 End Module

@@ -734,7 +734,7 @@ Public Class frmFornecedorSimplificado
 
     Private Sub CarregarDadosExistentes()
         Try
-            Dim fornecedor As Entidade = _contexto.BuscarTodosRegistros(Of Entidade)(Function(x) x.Codigo = CodigoFornecedorEdicao).FirstOrDefault()
+            Dim fornecedor As Mivorio.Empresarial.BD.Tabelas.Entidade = _contexto.BuscarTodosRegistros(Of Mivorio.Empresarial.BD.Tabelas.Entidade)(Function(x) x.Codigo = CodigoFornecedorEdicao).FirstOrDefault()
 
             If fornecedor IsNot Nothing Then
                 txt_IE.Text = If(fornecedor.InscricaoEstadual Is Nothing, "", fornecedor.InscricaoEstadual)

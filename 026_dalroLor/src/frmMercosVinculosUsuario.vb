@@ -46,7 +46,7 @@ Public Class frmMercosVinculosUsuario
 #Region "Métodos"
 
     Private Sub CarregarVinculos()
-        Dim servico As New ConfiguracoesEmpresa.BuscarUsuarioServico(IoC.Kernel.Get(Of BancoContexto)())
+        Dim servico As New Mivorio.Empresarial.Repositorio.ConfiguracoesEmpresa.BuscarUsuarioServico(IoC.Kernel.Get(Of BancoContexto)())
         Dim vinculos = servico.BuscarVinculosMobileUsuario(codigoUsuarioVinculo)
         Dim linhas As New List(Of VinculoMobileLinha)()
 
@@ -66,7 +66,7 @@ Public Class frmMercosVinculosUsuario
         ExibirResumo(vinculos, linhas)
     End Sub
 
-    Private Function MontarLinha(vinculo As Integracoes.Mercos.UsuarioVinculoMobile) As VinculoMobileLinha
+    Private Function MontarLinha(vinculo As Mivorio.Empresarial.BD.Tabelas.MercosMobile.UsuarioMobile) As VinculoMobileLinha
         Return New VinculoMobileLinha() With {
             .ID_MOBILE = vinculo.CodigoMobileApi,
             .CODIGO_USUARIO = vinculo.CodigoUsuario,
@@ -87,7 +87,7 @@ Public Class frmMercosVinculosUsuario
         Next
     End Sub
 
-    Private Sub ExibirResumo(vinculosUsuario As List(Of Integracoes.Mercos.UsuarioVinculoMobile),
+    Private Sub ExibirResumo(vinculosUsuario As List(Of Mivorio.Empresarial.BD.Tabelas.MercosMobile.UsuarioMobile),
                              linhas As List(Of VinculoMobileLinha))
 
         ' Key makes the anonymous type compare by value; links in 1/1, 1/1 and 1/2 give 1.

@@ -841,7 +841,7 @@ Public Class frmNotasFaturamentoCotaViajante
 
     End Function
 
-    Private Function CriarRelatorioCotaViajante(cotaViajante As Mivorio.Empresarial.IntegracaoTalroLix.Entidades.CotaViajante) As ReportDocument
+    Private Function CriarRelatorioCotaViajante(cotaViajante As Mivorio.Empresarial.Repositorio.Faturamentos.CotaViajanteConsulta) As ReportDocument
 
         Try
 

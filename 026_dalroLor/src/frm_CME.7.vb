@@ -17,7 +17,7 @@ Partial Public Class frm_CME
                     ' record at any step makes FirstOrDefault return Nothing, and the Catch below
                     ' handles it.
                     Dim CodigoCidade As Integer = _contexto.BuscarTodosRegistros(Of Filial).FirstOrDefault(Function(x) x.CodigoEmpresa = Variaveis.Codigo_Empresa AndAlso x.Codigo = Variaveis.Codigo_Filial).CodigoEntidade
-                    Dim CodigoRais As Integer = _contexto.BuscarTodosRegistros(Of Entidade).FirstOrDefault(Function(x) x.Codigo = CodigoCidade).CodigoCidade
+                    Dim CodigoRais As Integer = _contexto.BuscarTodosRegistros(Of Mivorio.Empresarial.BD.Tabelas.Entidade).FirstOrDefault(Function(x) x.Codigo = CodigoCidade).CodigoCidade
 
                     If _contexto.BuscarTodosRegistros(Of Cidade).FirstOrDefault(Function(x) x.Codigo = CodigoRais).CodigoRais = 4209102 Then 'CODIGO RAIS DE JOINVILLE
                         ' The list is only replaced for this city; elsewhere the existing items

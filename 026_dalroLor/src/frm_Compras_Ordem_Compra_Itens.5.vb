@@ -262,7 +262,7 @@ Partial Public Class frm_Compras_Ordem_Compra_Itens
             ' saved row.
             Regra_Calculo_Impostos(Me, frm_Compras_Ordem_Compra.lbl_Cod.Text, Me.ed_Item.Text, 6, False)
 
-            With New Impostos(GetConnectionString())
+            With New Mivorio.Empresarial.Servico.Impostos(GetConnectionString())
                 .ProcessarValoresImpostosOrdemCompra(CInt(frm_Compras_Ordem_Compra.lbl_Cod.Text), CInt(Me.ed_Item.Text), CInt(Me.txt_Produto.Text))
             End With
 

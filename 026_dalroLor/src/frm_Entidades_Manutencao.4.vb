@@ -500,7 +500,7 @@ Partial Public Class frm_Entidades_Manutencao
         ' Campo_Banco starts as the combo text itself, so any label not listed below is looked up
         ' as a column name exactly as written. The value typed in txt_Para has already been
         ' cleared, so nothing typed under the previous field's type carries over.
-        Dim Campo_Banco As String = cmb_Campos.Text
+        Campo_Banco = cmb_Campos.Text
 
         Select Case cmb_Campos.Text
             Case "TIPO"

@@ -258,7 +258,7 @@ Partial Public Class frm_Financeiro_Conta_Corrente_Transferencias
     If Me.txtValorMoeda.Text <> "" Then
       Dim valorMoeda As Decimal?
 
-      valorMoeda = New ConversaoValorMoedaServico(RepositorioBaseEmpresarial.obterInstanciaBanco).ConverterValorMoeda(
+      valorMoeda = New ConversaoValorMoedaServico(RepositorioBaseEmpresarial.ObterInstancia).ConverterValorMoeda(
         Me.txtValorMoeda.Text, If(Me.txtMoeda.Text = "", 0, Me.txtMoeda.Text)
         )
 

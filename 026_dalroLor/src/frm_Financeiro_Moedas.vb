@@ -1,6 +1,6 @@
 Imports ADODB
 Imports nMivorioEmpresarial.Mivorio.Empresarial.Design
-Imports nMivorioEmpresarial.Mivorio.Empresarial.Servico
+Imports Mivorio.Empresarial.Servico
 
 ''' <summary>
 ''' Currency form driven by Controla_Botoes: 1 is a blank new record, 3 is editing, 4 is a record

@@ -1,4 +1,5 @@
 Imports Mivorio.Empresarial.DBO
+Imports Mivorio.Empresarial.EstruturaBaseApi.Entities
 Imports Mivorio.Empresarial.IntegracaoApiPE.Entidades.Boleto.Retornos
 Imports Mivorio.Empresarial.IntegracaoApiPE.Entidades.Boletos.Retornos
 Imports Mivorio.Empresarial.Negocios.Integracoes.PagarMe

@@ -454,7 +454,7 @@ Partial Public Class frm_Forma_Pagamento
 
                 ' Text that passes IsNumeric but lies outside the Integer range makes CInt throw.
                 ' The error is reported and validation is not cancelled.
-                Dim bandeira As BandeiraCartao = _repositorioFinanceiro.BuscarBandeiraPorCodigo(CInt(Me.txtBandeira.Text))
+                Dim bandeira As Mivorio.Empresarial.Entities.Financeiro.BandeiraCartao = _repositorioFinanceiro.BuscarBandeiraPorCodigo(CInt(Me.txtBandeira.Text))
 
                 ' An unknown card brand clears the description and keeps focus in the box.
                 ' Non-numeric text skips this block and leaves the label and marker untouched.

@@ -164,7 +164,7 @@ Partial Public Class frm_Importar_NFCe
 
             ' Unlike the numeric fields, any text is looked up here, and only entities flagged as
             ' salespeople match.
-            Dim vendedorEncontrado = _contexto.BuscarTodosRegistros(Of Entidade)().FirstOrDefault(Function(x) x.Codigo = txtVendedor.Text AndAlso x.Vendedor = True)
+            Dim vendedorEncontrado = _contexto.BuscarTodosRegistros(Of Mivorio.Empresarial.BD.Tabelas.Entidade)().FirstOrDefault(Function(x) x.Codigo = txtVendedor.Text AndAlso x.Vendedor = True)
 
             If vendedorEncontrado Is Nothing Then
                 Call Provider_Erro(frm_Principal.ErrorProvider, txtVendedor, "Vendedor não encontrado", ErrorIconAlignment.MiddleLeft)

@@ -304,7 +304,7 @@ Partial Public Class frm_Importar_NFCom
         Dim listaItensImportados = _repositorioBase.BuscarTodosPorQuery($"SELECT * FROM TMP_NFE_IMPORTAR_ITENS WHERE CD_USUARIO = {Codigo_Usuario}")
         For Each itemImportado In listaItensImportados
             ' Buscar o item correspondente na lista temporária
-            Dim itemAtualizar As NFComItensImportarModel = listaItensAtualizar.FirstOrDefault(Function(item) item.CodigoItemNotaFormatado = itemImportado.CD_MATERIAL_INCLUIDO)
+            Dim itemAtualizar As NFComItensImportarModel = listaItensAtualizar.FirstOrDefault(Function(item) item.CodigoItem = itemImportado.CD_MATERIAL)
             ' Se o item foi encontrado, verificar o código vinculado na tabela temporária
             If itemAtualizar IsNot Nothing Then
                 If Not String.IsNullOrWhiteSpace(itemImportado.CD_MATERIAL_VINCULADO) Then

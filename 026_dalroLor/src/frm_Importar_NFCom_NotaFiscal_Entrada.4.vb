@@ -52,7 +52,7 @@ Partial Public Class frm_Importar_NFCom_NotaFiscal_Entrada
 
         dadosTabelaGradeTributaria = Get_Grade_Tributaria(Me, "", nfcomModel.CodigoFornecedor, codigoProduto, nfcomModel.Xml.Emitente.UF, True, 0, 0)
         ' A supplier that is not found counts as not using the tax grid.
-        possuiNatureza = If(_contexto.BuscarTodosRegistros(Of Entidade)(Function(x) x.Codigo = nfcomModel.CodigoFornecedor).FirstOrDefault()?.UtilizaGradeTributaria, False)
+        possuiNatureza = If(_contexto.BuscarTodosRegistros(Of Mivorio.Empresarial.BD.Tabelas.Entidade)(Function(x) x.Codigo = nfcomModel.CodigoFornecedor).FirstOrDefault()?.UtilizaGradeTributaria, False)
 
         If (dadosTabelaGradeTributaria.Tables.Count > 0) AndAlso
                         (dadosTabelaGradeTributaria.Tables(0).Rows.Count > 0) Then

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The controls the material search (PesquisarMaterial) fills and the designer lacks: the purchase
+''' The controls the material search (PesquisarMaterial) fills and the designer lacks: the staged
 ''' notes grid, the naturezas and stock panels and the stock-by-branch grid, on their own tab.
 ''' </summary>
 Partial Public Class frm_Importar_NFe_Produtos_Semelhantes
@@ -35,6 +35,11 @@ Partial Public Class frm_Importar_NFe_Produtos_Semelhantes
         tab_Naturezas_Estoque.Controls.Add(grb_Estoque)
         tab_Naturezas_Estoque.Controls.Add(dgv_Notas)
         tab_Principal.TabPages.Add(tab_Naturezas_Estoque)
+
+        ' The notes staged for import (TMP_NFE_IMPORTAR) whose items this screen links.
+        dgv_Notas.DataSource = Tabela_Recordset(Executar_Consulta("SELECT CD_ID AS CD_NOTA_COMPRA, NR_DOCUMENTO, DS_FORNECEDOR, NR_CHAVE_NFE FROM DBO.TMP_NFE_IMPORTAR WHERE CD_USUARIO = ? ORDER BY CD_ID",
+                                                                  CLng(Variaveis.Codigo_Usuario)))
+        If dgv_Notas.Rows.Count > 0 Then dgv_Notas.CurrentCell = dgv_Notas.Rows(0).Cells("CD_NOTA_COMPRA")
     End Sub
 
 End Class

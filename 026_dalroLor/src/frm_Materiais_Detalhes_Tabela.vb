@@ -98,3 +98,17 @@ Public Class frm_Materiais_ClassificacaoTributaria_IBS_CBS
         Me.Text &= " - " & frm_Materiais.txt_Codigo.Text & " - " & frm_Materiais.txt_Material.Text
     End Sub
 End Class
+
+''' <summary>
+''' The further calibres a weapon or ammunition product takes (TBL_ARMAMENTO_CALIBRES_VINCULADOS:
+''' CD_CALIBRE of TBL_CALIBRES_ARMAMENTOS), besides its own calibre shown in the title.
+''' </summary>
+Public Class FrmMateriaisCalibresVinculados
+    Inherits Detalhe_Tabela
+
+    Public Sub New(ByVal Codigo_Material As String, ByVal Descricao_Material As String, ByVal Calibre As String)
+        MyBase.New("Calibres Vinculados - " & Codigo_Material & " - " & Descricao_Material & If(Trim(Calibre) <> "", " (Calibre " & Calibre & ")", ""),
+                   "TBL_ARMAMENTO_CALIBRES_VINCULADOS", "CD_MATERIAL", "CD_CALIBRE")
+        If IsNumeric(Codigo_Material) Then Valor_Chave = CLng(Codigo_Material)
+    End Sub
+End Class

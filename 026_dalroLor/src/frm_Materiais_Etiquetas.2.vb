@@ -282,7 +282,7 @@ Partial Public Class frm_Materiais_Etiquetas
          ' CursorLocation 3 is adUseClient, and both timeouts are in seconds. On any failure the
          ' error is reported and Nothing is returned, so callers must check for it.
          Dim Conexao As New ADODB.Connection With {.ConnectionTimeout = 120, .CommandTimeout = 120, .CursorLocation = 3}
-         Conexao.ConnectionString = ObterStringConexaoBancoLog()
+         Conexao.ConnectionString = ConexaoBd.CnBanco_Log.ConnectionString
          Conexao.Open()
          Return Conexao
 

@@ -66,7 +66,7 @@ Partial Public Class frm_Materiais_Manutencao
 
             ' On failure this returns False before the status line is reset, so the status bar
             ' keeps showing the waiting message.
-            If Not IsSucessoRespostaServico(metodoServico, Controls, True) Then Return False
+            If Not IsSucessoRespostaServico(metodoServico, New Dictionary(Of String, Control), True) Then Return False
 
             Call Atualizar_Menu_Status("Pronto.")
 

@@ -371,7 +371,7 @@ Partial Public Class frm_NotaFiscal_Entrada
     Private Sub exibeObsFornecedor()
         Try
             'Faz select para obter dados da entidade.
-            Dim entidade As Entidade = RepositorioBaseEmpresarial.ObterInstancia.BuscarPorQueryGerador(Of Entidade)($"CD_ENTIDADE = {txt_Fornecedor.Text}")
+            Dim entidade As Mivorio.Empresarial.BD.Tabelas.Entidade = RepositorioBaseEmpresarial.ObterInstancia.BuscarPorQueryGerador(Of Mivorio.Empresarial.BD.Tabelas.Entidade)($"CD_ENTIDADE = {txt_Fornecedor.Text}")
             'Exibe notificação com observação do fornecedor
             Dim obs = entidade.Observacoes
             If Not String.IsNullOrEmpty(obs) Then

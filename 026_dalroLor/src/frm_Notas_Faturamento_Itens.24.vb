@@ -122,7 +122,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
             Dim qdCme = _bancoContexto.BuscarTodosRegistros(Of Mivorio.Empresarial.BD.Tabelas.Contabilidade.Cme)(Function(x) CDbl(x.CodigoCme) = CDbl(txt_CME.Text)) _
                 .Select(Function(x) x.CodigoClassificacaoTributariaIbsCbs)
 
-            Dim qsClassificacaoTributaria = _bancoContexto.BuscarTodosRegistros(Of Contabilidade.ClassificacaoTributariaCstIbCb)(Function(x) True)
+            Dim qsClassificacaoTributaria = _bancoContexto.BuscarTodosRegistros(Of Mivorio.Empresarial.Entities.Contabilidade.ClassificacaoTributaria)(Function(x) True)
 
             ' FirstOrDefault on a Boolean yields False when the CME has no linked classification,
             ' so the panels are hidden.

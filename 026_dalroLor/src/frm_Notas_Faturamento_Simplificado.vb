@@ -141,7 +141,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
 
     Private _valorTotalDescontos As Decimal
 
-    Private _configuracaoEmpresa As Empresa
+    Private _configuracaoEmpresa As Mivorio.Empresarial.Dominio.Entidades.Empresa
 
 
     Private _valorTotalMateriasContrato As Decimal

@@ -61,7 +61,7 @@ Partial Public Class frm_Orcamentos_Balcao
             Dim gerarItens As Boolean = (cupomFiscalOrcamentoImportadoPdv = 0 OrElse formaFaturamentoNfce = FormaFaturamentoNfce.Servicos)
             Dim gerarServicos As Boolean = (cupomFiscalOrcamentoImportadoPdv = 0 OrElse formaFaturamentoNfce = FormaFaturamentoNfce.Produtos)
 
-            If cupomFiscalOrcamentoImportadoPdv > 0 AndAlso formaFaturamentoNfce = FormaFaturamentoNfce.Nao Then
+            If cupomFiscalOrcamentoImportadoPdv > 0 AndAlso formaFaturamentoNfce = FormaFaturamentoNfce.ProdutosServicos Then
                 MsgBox($"JÁ EXISTE UM CUPOM VINCULADO PARA O ORÇAMENTO ATUAL!{vbNewLine}Cupom Nr.: {cupomFiscalOrcamentoImportadoPdv}", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                 Exit Sub
             End If

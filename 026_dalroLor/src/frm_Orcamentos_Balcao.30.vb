@@ -391,7 +391,7 @@ Partial Public Class frm_Orcamentos_Balcao
                 End If
 
                 Dim sql As String = "SELECT CD_ORCAMENTO FROM DBO.TBL_ORCAMENTOS WHERE (" & where & ")"
-                Call Abrir_TabelaSQL(TbPesquisa, sql, System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name)
+                Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, TbPesquisa, sql)
                 sql = String.Empty
 
                 If TbPesquisa.RecordCount > 0 Then

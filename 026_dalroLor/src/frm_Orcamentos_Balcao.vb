@@ -281,7 +281,7 @@ Partial Public Class frm_Orcamentos_Balcao
     ''' </summary>
     Private _repositorioFaturamento As FaturamentoRepositorio
 
-    Private _repositorioFinanceiroa As Configuracoes
+    Private _repositorioFinanceiroa As Mivorio.Empresarial.Entities.Financeiro.ConfiguracoesFinanceiro
 
     Private _lancamentoServico As PagamentoLancamentoServico
 

@@ -369,10 +369,9 @@ Partial Public Class frm_Orcamentos_Gerar_Dados_Automaticos
                     Call Get_Exportacao_Arquivos("frm_Integracao_WS_Mivorio_Tributario", False)
 
                     If Not X_Gerar_Outras Then
-                        Mivorio_Tributario.LctoFisSai_Faturamento(Cod_Lancamento_NF, True, True)
+                        Mivorio_Tributario.LctoFisSai_Faturamento(Cod_Lancamento_NF, True)
                     Else
-                        ' Date.MinValue is passed for both date arguments.
-                        Mivorio_Tributario.LctoFisSai_Outras_Notas_Saidas(Cod_Lancamento_NF, True, True, Date.MinValue, Date.MinValue)
+                        Mivorio_Tributario.LctoFisSai_Outras_Notas_Saidas(Cod_Lancamento_NF, True)
                     End If
                 End If
 

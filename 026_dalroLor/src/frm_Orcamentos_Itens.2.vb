@@ -608,7 +608,7 @@ Partial Public Class frm_Orcamentos_Itens
     Private _possuiCondicaoEspecial As Boolean = False
     Private _materialRepositorio As IMaterialRepositorio = New MaterialRepositorio(RepositorioBaseEmpresarial.ObterInstancia)
     Private AlmoxarifadoRepositorio As IAlmoxarifadoRepositorio = New AlmoxarifadoRepositorio
-    Private _empresaRepositorio As IEmpresaRepositorio = New EmpresaRepositorio(RepositorioBaseEmpresarial.ObterInstancia)
+    Private _empresaRepositorio As Mivorio.Empresarial.Repositorio.Interfaces.IEmpresaRepositorio = New EmpresaRepositorio(RepositorioBaseEmpresarial.ObterInstancia)
     Dim controlarLiberacaoDesconto As Boolean = False
 #End Region
 End Class

@@ -233,7 +233,7 @@ Partial Public Class frm_Ordem_Servico
             Dim isPermitirFaturarServicosOrdemServico = numeroCupomFiscaOrdemServicoImportadaPdv = 0 OrElse
                 formaFaturamentoNfce = FormaFaturamentoNfce.Produtos
 
-            If numeroCupomFiscaOrdemServicoImportadaPdv > 0 AndAlso formaFaturamentoNfce = FormaFaturamentoNfce.ItensServico Then
+            If numeroCupomFiscaOrdemServicoImportadaPdv > 0 AndAlso formaFaturamentoNfce = FormaFaturamentoNfce.ProdutosServicos Then
 
                 MsgBox($"Ordem de Serviço já Faturada no Frente de Caixa-PDV{vbCrLf}Cupom Nr.: {numeroCupomFiscaOrdemServicoImportadaPdv}", MsgBoxStyle.Exclamation, My.Application.Info.Title)
 

@@ -31,7 +31,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
 
         Catch ex As ValorMinimoPermitidoParcelaExcecao
             'Remove o lançamento de pagamento gerado 
-            Dim ordemSimplificada As OrdemServico
+            Dim ordemSimplificada As Mivorio.Empresarial.Entities.Faturamento.OrdemServico.OrdemServico
             ordemSimplificada = _buscaFaturamentoServico.ObterOrdemServico(ed_Ordem.Text)
 
             If ordemSimplificada IsNot Nothing Then

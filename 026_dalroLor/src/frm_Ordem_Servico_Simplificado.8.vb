@@ -117,7 +117,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
             Dim importarServicos As Boolean = intNumeroCupomFiscal = 0 OrElse formaFaturamento = FormaFaturamentoNfce.Servicos
             Dim importarProdutos As Boolean = intNumeroCupomFiscal = 0 OrElse formaFaturamento = FormaFaturamentoNfce.Produtos
 
-            If intNumeroCupomFiscal > 0 AndAlso formaFaturamento = FormaFaturamentoNfce.Tudo Then
+            If intNumeroCupomFiscal > 0 AndAlso formaFaturamento = FormaFaturamentoNfce.ProdutosServicos Then
                 MsgBox(String.Format("Ordem de Serviço já Faturada no Frente de Caixa-PDV{0}Cupom Nr.: {1}", vbNewLine, intNumeroCupomFiscal), MsgBoxStyle.Exclamation, My.Application.Info.Title)
                 Loading_Fim(False)
 

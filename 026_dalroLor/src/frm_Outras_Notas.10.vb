@@ -169,7 +169,7 @@ Partial Public Class frm_Outras_Notas
                             0, False)
 
             ' An empty note code is sent as 0.
-            Dim consultaValorTotalIcmsItens As Outras_Notas.DadosIcmsItens =
+            Dim consultaValorTotalIcmsItens As Mivorio.Empresarial.Negocios.Faturamento.Outras_Notas.DadosIcmsItens =
                 _faturamentoRepositorio.RetornarValorTotalIcmsItens(
                     If(String.IsNullOrEmpty(txt_Codigo.Text), 0, txt_Codigo.Text))
 

@@ -57,7 +57,7 @@ Partial Public Class frm_Outras_Notas
             End If
             'NFCom
             If txtSintegra.Text = "62" Then
-                Dim certificado As Security.Cryptography.X509Certificates.X509Certificate2 = Nothing
+                Dim certificado As System.Security.Cryptography.X509Certificates.X509Certificate2 = Nothing
                 ' A certificate is passed only when the emission type is not 1.
                 If CInt(txt_Tipo_NFe.Text) = 1 Then
                     certificado = Nothing

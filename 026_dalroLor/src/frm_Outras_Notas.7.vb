@@ -30,8 +30,7 @@ Partial Public Class frm_Outras_Notas
                 itemNota.CodigoMaterial,
                 itemNota.CodigoCme,
                 CInt(txt_Entidade.Text),
-                OrigemLancamento.OutrasNotas,
-                UsarUnidadeMedidaMaterial:=True)
+                OrigemLancamento.OutrasNotas)
         Next
     End Sub
 

@@ -342,7 +342,7 @@ Partial Public Class frm_Painel_Gerencial
 
             ' DEVOLUCOES
             Dim devolucoes As New List(Of Mivorio.Empresarial.Dominio.ObjetosDeValor.DevolucaoFaturamentoPainelGerencial)
-            devolucoes = New PainelGerencialFaturamento(ConexaoBd.ConexaoEmpresarial).
+            devolucoes = New Mivorio.Empresarial.Servico.PainelGerencialFaturamento(ConexaoBd.ConexaoEmpresarial).
                                                                         BuscarDevolucoes(x_filtro_dev, x_filtro_empresa, x_filtro_fillial)
 
             If devolucoes.Count > 0 Then

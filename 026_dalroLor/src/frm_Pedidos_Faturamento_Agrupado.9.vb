@@ -289,11 +289,11 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
 
                     If X_Gerar_Outras = False Then
 
-                        Mivorio_Tributario.LctoFisSai_Faturamento(Cod_Lancamento_NF, True, True)
+                        Mivorio_Tributario.LctoFisSai_Faturamento(Cod_Lancamento_NF, True)
 
                     Else
 
-                        Mivorio_Tributario.LctoFisSai_Outras_Notas_Saidas(Cod_Lancamento_NF, True, True, Date.MinValue, Date.MinValue)
+                        Mivorio_Tributario.LctoFisSai_Outras_Notas_Saidas(Cod_Lancamento_NF, True)
 
                     End If
 

@@ -335,7 +335,7 @@ Public Class frm_ReformaTributaria
             End If
 
             Dim classificacao = _contexto _
-                .BuscarTodosRegistros(Of Contabilidade.ClassificacaoTributariaCstIbCb)(Function(x) x.CodigoId = codigoClassificacaoIbsCbs) _
+                .BuscarTodosRegistros(Of Mivorio.Empresarial.Entities.Contabilidade.ClassificacaoTributaria)(Function(x) x.CodigoId = codigoClassificacaoIbsCbs) _
                 .FirstOrDefault()
 
             If classificacao Is Nothing Then
@@ -482,7 +482,7 @@ Public Class frm_ReformaTributaria
         txtCodigoIndicadorOperacao.Text = Convert.ToString(If(natureza.CodigoIndicadorOperacao, ""))
         lblCodigoIndicadorOperacao.Text = CodigoIndicadorOperacao
 
-        Dim descricaoClassificacaoTributariaIBSCBS As String = _contexto.BuscarTodosRegistros(Of Contabilidade.ClassificacaoTributariaCstIbCb)(Function(x) x.CodigoId = natureza.CodigoClassificacaoTributariaIbsCbs).FirstOrDefault()?.DescricaoCstIbsCbs
+        Dim descricaoClassificacaoTributariaIBSCBS As String = _contexto.BuscarTodosRegistros(Of Mivorio.Empresarial.Entities.Contabilidade.ClassificacaoTributaria)(Function(x) x.CodigoId = natureza.CodigoClassificacaoTributariaIbsCbs).FirstOrDefault()?.DescricaoCstIbsCbs
 
         txtClassificacaoTributariaIBSCBS.Text = Convert.ToString(If(natureza.CodigoClassificacaoTributariaIbsCbs, ""))
         lblClassificacaoTributariaIBSCBS.Text = descricaoClassificacaoTributariaIBSCBS

@@ -96,6 +96,21 @@ Namespace Contabilizacao
         End Sub
 
         ''' <summary>
+        ''' A settlement named by the core's accounting parameters (CodigoLancamento, NumeroParcela,
+        ''' CodigoItem and OrigemContabilizacao, whose values are the ledger's origin codes), posted on
+        ''' the host's connection in Variaveis.CnBanco.
+        ''' </summary>
+        Public Sub New(ByVal Parametros As Object)
+            Me.New(Variaveis.CnBanco, CType(CInt(Parametros.OrigemContabilizacao), OrigemContabilizacao), CInt(Parametros.CodigoLancamento), CInt(Parametros.NumeroParcela), CInt(Parametros.CodigoItem))
+        End Sub
+
+        ''' <summary>
+        ''' True when the last ProcessarLancamento left postings of this document and origin; the
+        ''' settlement screens post by item otherwise.
+        ''' </summary>
+        Public ReadOnly Property IsContabilizouProcedure As Boolean
+
+        ''' <summary>
         ''' CD_ORIGEM handed to the procedure. A payable named by one of its instalments is that
         ''' instalment's settlement.
         ''' </summary>
@@ -144,20 +159,25 @@ Namespace Contabilizacao
         End Function
 
         ''' <summary>
-        ''' Posts the document. A document that is not found posts nothing.
+        ''' Posts the document and answers True; a document that is not found posts nothing and
+        ''' answers False.
         ''' </summary>
-        Public Sub ProcessarLancamento()
+        Public Function ProcessarLancamento() As Boolean
             Dim Tabela As String() = Documento()
             Dim Rs As ADODB.Recordset = Comando("SELECT CD_FILIAL FROM " & Tabela(0) & " WHERE " & Tabela(1) & " = ?", Cd_Lancamento).Execute()
             If Rs.EOF OrElse IsDBNull(Rs.Fields("CD_FILIAL").Value) Then
                 Rs.Close()
-                Exit Sub
+                Return False
             End If
             Dim Cd_Filial As Integer = CInt(Rs.Fields("CD_FILIAL").Value)
             Rs.Close()
 
             Comando("{call SP_CONTABIL_CONTABILIZAR(?, ?, ?, ?, ?)}", Cd_Lancamento, Cd_Origem, Cd_Filial, Nr_Parcela, Cd_Item).Execute()
-        End Sub
+            Rs = Comando("SELECT COUNT(*) FROM TBL_CONTABIL_LANCAMENTOS_CTB WHERE CD_LANCAMENTO = ? AND CD_ORIGEM = ?", Cd_Lancamento, Cd_Origem).Execute()
+            _IsContabilizouProcedure = CInt(Rs.Fields(0).Value) > 0
+            Rs.Close()
+            Return True
+        End Function
 
         ''' <summary>
         ''' Removes the document's postings of this origin.

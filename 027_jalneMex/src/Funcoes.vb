@@ -168,4 +168,20 @@ Public Module Funcoes
         Return Cmd
     End Function
 
+    ''' <summary>
+    ''' The text for a bank file: accented letters and the cedilla become their plain letters and every
+    ''' other character that is not a letter, digit or space becomes a space, so a fixed-width field keeps
+    ''' its length ("Ação-1" gives "Acao 1"). Nothing gives "".
+    ''' </summary>
+    Public Function RemoveAcentosECaracteresEspeciais(ByVal Texto As String) As String
+        If Texto Is Nothing Then Return ""
+        Dim Resultado As New System.Text.StringBuilder(Texto.Length)
+        For Each Caractere As Char In Texto
+            Dim Simples As String = Caractere.ToString().Normalize(System.Text.NormalizationForm.FormD)
+            Dim Letra As Char = Simples(0)
+            Resultado.Append(If(Char.IsLetterOrDigit(Letra) AndAlso AscW(Letra) < 128, Letra, " "c))
+        Next
+        Return Resultado.ToString()
+    End Function
+
 End Module

@@ -18,6 +18,15 @@ namespace Mivorio.Empresarial.DBO
     {
         private readonly DataOptions _opcoes;
 
+        /// <summary>
+        /// The program's classes name a column's words without its underscores (CD_LANCAMENTO fills
+        /// cdLancamento, Codigo_Siafi_Municipio codigoSiafiMunicipio); an exact name still matches first.
+        /// </summary>
+        static RepositorioBase()
+        {
+            DefaultTypeMap.MatchNamesWithUnderscores = true;
+        }
+
         public RepositorioBase()
         {
         }
@@ -25,6 +34,27 @@ namespace Mivorio.Empresarial.DBO
         public RepositorioBase(DataOptions opcoes)
         {
             _opcoes = opcoes;
+        }
+
+        /// <summary>A repository on another database: its connection string and its linq2db provider name (GerenciadorFirebirdPostgreSql).</summary>
+        public RepositorioBase(string conexao, string provedor)
+            : this(new DataOptions().UseConnectionString(provedor, conexao))
+        {
+        }
+
+        /// <summary>Whether the database answers: a connection opens (and closes again).</summary>
+        public bool TestarConexao()
+        {
+            try
+            {
+                using (var contexto = AbrirContexto())
+                using (var conexao = contexto.OpenDbConnection())
+                    return true;
+            }
+            catch (Exception)
+            {
+                return false;
+            }
         }
 
         protected internal BancoContextoBase AbrirContexto()

@@ -10,6 +10,9 @@ namespace Mivorio.Empresarial.Enumerador
         NotaFiscalDevolucao = 31,
 
         /// <summary>An outgoing other note of products or services.</summary>
-        NotaFiscalProdutoPrestacaoServicos = 32
+        NotaFiscalProdutoPrestacaoServicos = 32,
+
+        /// <summary>A payable paid (the DDA return's payments): the ledger's payables-settlement origin (5).</summary>
+        Contas_Pagar_Pagamento = 5
     }
 }

@@ -72,6 +72,44 @@ namespace Mivorio.Empresarial.Servico
             }
         }
 
+        /// <summary>
+        /// Recomputes the added costs recorded on the production order for the product after its pointed cost changed: a
+        /// cost recorded as a share takes that share of the new cost, one set as a value its unit value (as set for the
+        /// product) times the quantity produced, as SalvarCustosAgregadosProdutoProduzido records them.
+        /// </summary>
+        public void AtualizarValorCustoAgregado(int codigoOrdemProducao, int codigoProduto, decimal valorCustoTotalApontado, int quantidadeProduzida)
+        {
+            var custosProduto = BuscarCustosAgregadosProduto(codigoProduto);
+            using (var conexao = new SqlConnection(_conexao))
+            {
+                conexao.Open();
+                using (var transacao = conexao.BeginTransaction())
+                {
+                    using (var percentuais = new SqlCommand(
+                        "UPDATE DBO.TBL_PRODUTO_PRODUZIDO_CUSTOS_AGREGADOS SET VL_CUSTO = ROUND(@custo * PR_CUSTO / 100, 2) " +
+                        "WHERE CD_ORDEM_PRODUCAO = @ordem AND CD_PRODUTO_PRODUZIDO = @produto AND PR_CUSTO > 0", conexao, transacao))
+                    {
+                        percentuais.Parameters.AddWithValue("@custo", valorCustoTotalApontado);
+                        percentuais.Parameters.AddWithValue("@ordem", codigoOrdemProducao);
+                        percentuais.Parameters.AddWithValue("@produto", codigoProduto);
+                        percentuais.ExecuteNonQuery();
+                    }
+                    foreach (var custo in custosProduto.FindAll(c => c.PercentualCusto <= 0))
+                        using (var valor = new SqlCommand(
+                            "UPDATE DBO.TBL_PRODUTO_PRODUZIDO_CUSTOS_AGREGADOS SET VL_CUSTO = @valor " +
+                            "WHERE CD_ORDEM_PRODUCAO = @ordem AND CD_PRODUTO_PRODUZIDO = @produto AND CD_CUSTO_AGREGADO = @item AND ISNULL(PR_CUSTO, 0) <= 0", conexao, transacao))
+                        {
+                            valor.Parameters.AddWithValue("@valor", custo.ValorCusto * quantidadeProduzida);
+                            valor.Parameters.AddWithValue("@ordem", codigoOrdemProducao);
+                            valor.Parameters.AddWithValue("@produto", codigoProduto);
+                            valor.Parameters.AddWithValue("@item", custo.CodigoCustoItem);
+                            valor.ExecuteNonQuery();
+                        }
+                    transacao.Commit();
+                }
+            }
+        }
+
         /// <summary>The quantity of the product the production order produced (TBL_ORDEM_PRODUCAO_PRODUTO_PRODUZIDO).</summary>
         public decimal BuscarQuantidadeProdutoProduzido(int codigoOrdemProducao, int codigoProduto)
         {

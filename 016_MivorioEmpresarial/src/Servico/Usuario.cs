@@ -1,4 +1,5 @@
 using System;
+using System.Linq;
 using System.Data.SqlClient;
 using Mivorio.Empresarial.BD;
 
@@ -45,11 +46,17 @@ namespace Mivorio.Empresarial.Servico
                 new SqlParameter("@usuario", codigoUsuario), new SqlParameter("@filial", codigoFilial))) > 0;
         }
 
-        /// <summary>Whether the department is among the user's allowed departments (TBL_USUARIOS_DEPARTAMENTOS_PERMISSOES).</summary>
-        public bool ValidarPermissaoDepartamentoUsuario(int codigoUsuario, int codigoDepartamento)
+        /// <summary>
+        /// The department (TBL_DEPARTAMENTOS) when it is among the user's allowed departments
+        /// (TBL_USUARIOS_DEPARTAMENTOS_PERMISSOES); null otherwise.
+        /// </summary>
+        public Dominio.Entidades.Departamento ValidarPermissaoDepartamentoUsuario(int codigoUsuario, int codigoDepartamento)
         {
-            return Convert.ToInt32(Consultar("SELECT COUNT(*) FROM DBO.TBL_USUARIOS_DEPARTAMENTOS_PERMISSOES WHERE CD_CODUSUARIO = @usuario AND CD_DEPARTAMENTO = @departamento",
-                new SqlParameter("@usuario", codigoUsuario), new SqlParameter("@departamento", codigoDepartamento))) > 0;
+            return LeitorRegistros.Ler<Dominio.Entidades.Departamento>(_conexao,
+                "SELECT D.CD_DEPARTAMENTO AS cdDepartamento, D.DS_DEPARTAMENTO AS dsDepartamento FROM DBO.TBL_DEPARTAMENTOS D " +
+                "INNER JOIN DBO.TBL_USUARIOS_DEPARTAMENTOS_PERMISSOES P ON P.CD_DEPARTAMENTO = D.CD_DEPARTAMENTO " +
+                "WHERE P.CD_CODUSUARIO = @usuario AND D.CD_DEPARTAMENTO = @departamento",
+                new SqlParameter("@usuario", codigoUsuario), new SqlParameter("@departamento", codigoDepartamento)).FirstOrDefault();
         }
 
         /// <summary>
@@ -71,6 +78,47 @@ namespace Mivorio.Empresarial.Servico
                 conexao.Open();
                 comando.ExecuteNonQuery();
             }
+        }
+
+        /// <summary>
+        /// Whether the user may change the registrations of the screen (X_ALTERAR of TBL_USUARIOS_PERMISSOES for the form
+        /// CD_FORMULARIO; the customer and supplier screens ask with their form 10); an administrator always may.
+        /// </summary>
+        public bool BuscarPermissaoAlterarCliente(int codigoFormulario, int codigoUsuario)
+        {
+            if (VerificaUsuarioAdmin(codigoUsuario))
+                return true;
+            var alterar = Consultar("SELECT X_ALTERAR FROM DBO.TBL_USUARIOS_PERMISSOES WHERE CD_FORMULARIO = @formulario AND CD_CODUSUARIO = @usuario",
+                new SqlParameter("@formulario", codigoFormulario), new SqlParameter("@usuario", codigoUsuario));
+            return alterar != null && alterar != DBNull.Value && Convert.ToBoolean(alterar);
+        }
+
+        /// <summary>Sets the user's access-control date (TBL_USUARIOS.DT_CONTROLE_ACESSO); null clears it, as the logout does.</summary>
+        public void AtualizarDataControleAcesso(int codigoUsuario, DateTime? data)
+        {
+            using (var conexao = new SqlConnection(_conexao))
+            using (var comando = new SqlCommand("UPDATE DBO.TBL_USUARIOS SET DT_CONTROLE_ACESSO = @data WHERE CD_CODUSUARIO = @usuario", conexao))
+            {
+                comando.Parameters.AddWithValue("@data", (object)data ?? DBNull.Value);
+                comando.Parameters.AddWithValue("@usuario", codigoUsuario);
+                conexao.Open();
+                comando.ExecuteNonQuery();
+            }
+        }
+
+        /// <summary>
+        /// What the user may do on the screen (the form whose DS_NOMEFORM in TBL_FORMULARIOS is the screen's name) in the
+        /// company's branch (TBL_USUARIOS_PERMISSOES_FILIAIS); null when the user has no rights recorded for it (the caller
+        /// then denies all).
+        /// </summary>
+        public Dominio.ObjetosDeValor.PermissaoUsuario BuscarPermissaoAcessoUsuario(int codigoUsuario, int codigoEmpresa, int codigoFilial, string nomeFormulario)
+        {
+            return LeitorRegistros.Ler<Dominio.ObjetosDeValor.PermissaoUsuario>(_conexao,
+                "SELECT P.CD_CODUSUARIO AS codigoUsuario, P.X_INCLUIR AS xIncluir, P.X_ALTERAR AS xAlterar, P.X_EXCLUIR AS xExcluir " +
+                "FROM DBO.TBL_USUARIOS_PERMISSOES_FILIAIS P INNER JOIN DBO.TBL_FORMULARIOS F ON F.CD_FORMULARIO = P.CD_FORMULARIO " +
+                "WHERE P.CD_CODUSUARIO = @usuario AND P.CD_EMPRESA = @empresa AND P.CD_FILIAL = @filial AND F.DS_NOMEFORM = @formulario",
+                new SqlParameter("@usuario", codigoUsuario), new SqlParameter("@empresa", codigoEmpresa),
+                new SqlParameter("@filial", codigoFilial), new SqlParameter("@formulario", nomeFormulario ?? "")).FirstOrDefault();
         }
 
         private object Consultar(string sql, params SqlParameter[] parametros)

@@ -14,5 +14,11 @@ namespace Mivorio.Empresarial.BD.Tabelas
 
         [Column("DS_UF")]
         public string Uf { get; set; }
+
+        [Column("CD_ESTADO")]
+        public int? CodigoEstado { get; set; }
+
+        [Association(ThisKey = nameof(CodigoEstado), OtherKey = nameof(Estado.Codigo), CanBeNull = true)]
+        public Estado Estados { get; set; }
     }
 }

@@ -16,5 +16,9 @@ namespace Mivorio.Empresarial.BD.Tabelas
 
         [Column("X_UTILIZAR_CODIGO_INTERNO_IMPORTACAO_XML")]
         public bool UtilizaCodigoInternoImportacaoXml { get; set; }
+
+        /// <summary>A seller sees only the orders he made.</summary>
+        [Column("X_VENDEDOR_VISUALIZA_SOMENTE_PEDIDOS_PROPRIOS")]
+        public bool VendedorVisualizaSomentePedidosProprios { get; set; }
     }
 }

@@ -12,5 +12,13 @@ namespace Mivorio.Empresarial.BD.Tabelas
         /// <summary>How the tax-transparency note is generated (NR_METODO_GERAR_OBS_LEI_TRANSPARENCIA).</summary>
         [NotColumn]
         public int MetodoGerarObservacaoLeiTransparencia { get; set; }
+
+        /// <summary>The company controls stock by warehouse (X_USA_CONTROLE_ALMOXARIFADO).</summary>
+        [NotColumn]
+        public bool UsaControleAlmoxarifado { get; set; }
+
+        /// <summary>The ledger accounts of new entities are created automatically (X_GERA_CONTA_CTB_AUTOMATICA).</summary>
+        [NotColumn]
+        public bool GeraContaContabilAutomatica { get; set; }
     }
 }

@@ -11,5 +11,9 @@ namespace Mivorio.Empresarial.BD.Tabelas
         /// <summary>Whether the instalments are detailed in the NF-e XML (X_DETALHAR_PARCELAS_XML_NFE).</summary>
         [Column("X_DETALHAR_PARCELAS_XML_NFE")]
         public bool DetalharParcelasXmlNfe { get; set; }
+
+        /// <summary>A down payment value is asked for when the payment form is chosen (X_ENTRADA_VALOR).</summary>
+        [Column("X_ENTRADA_VALOR")]
+        public bool InformarValorEntrada { get; set; }
     }
 }

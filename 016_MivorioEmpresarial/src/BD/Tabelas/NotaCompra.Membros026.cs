@@ -23,5 +23,12 @@ namespace Mivorio.Empresarial.BD.Tabelas
 
         [Column("DT_ATUALIZACAO")]
         public DateTime? DataAtualizacao { get; set; }
+
+        [Column("DT_ENTRADA")]
+        public DateTime? DataEntrada { get; set; }
+
+        /// <summary>The goods' value of the note, before the withheld taxes come off its total.</summary>
+        [Column("VL_MATERIAIS")]
+        public decimal ValorMateriais { get; set; }
     }
 }

@@ -7,5 +7,12 @@ namespace Mivorio.Empresarial.BD.Tabelas
     {
         [Column("NR_QUANTIDADE_CONFERIDA")]
         public decimal? QuantidadeConferida { get; set; }
+
+        [Column("CD_ALMOXARIFADO")]
+        public int? CodigoAlmoxarifado { get; set; }
+
+        /// <summary>The item's description as the invoice prints it (DS_MATERIAL).</summary>
+        [Column("DS_MATERIAL")]
+        public string Material { get; set; }
     }
 }

@@ -34,5 +34,9 @@ namespace Mivorio.Empresarial.Entities.Contabilidade
         /// <summary>The products' total enters the NF-e total.</summary>
         [Column("X_TOTAL_PRODUTO_NFE")]
         public bool TotalProdutoNfe { get; set; }
+
+        /// <summary>The own ICMS is deducted from the ICMS ST value (X_DEDUZIR_ICMS_NORMAL_VALOR_ICMS_ST).</summary>
+        [Column("X_DEDUZIR_ICMS_NORMAL_VALOR_ICMS_ST")]
+        public bool DeduzirIcms { get; set; }
     }
 }

@@ -13,6 +13,12 @@ namespace Mivorio.Empresarial.Entities.Entidades
         public string Bairro { get; set; }
         public string CEP { get; set; }
         public string Telefone { get; set; }
+
+        /// <summary>
+        /// The professional's registration at CIDASC (TBL_ENTIDADES.NR_CADASTRO_PROFISSIONAL_CIDASC), part of SC's prescription number;
+        /// filled when the repository's query selects it (AS CadastroProfissionalCidasc).
+        /// </summary>
+        public string CadastroProfissionalCidasc { get; set; }
         public int CodigoCidade { get; set; }
         public int? CodigoClassificacao { get; set; }
 

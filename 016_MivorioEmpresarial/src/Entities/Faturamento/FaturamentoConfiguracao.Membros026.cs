@@ -12,5 +12,9 @@ namespace Mivorio.Empresarial.Entities.Faturamento
         /// <summary>How the lot is picked automatically (0: not automatically; see TipoBuscaAutomaticaLote).</summary>
         [Column("NR_BUSCAR_LOTE_AUTOMATICAMENTE")]
         public int BuscarLoteAutomaticamente { get; set; }
+
+        /// <summary>The invoice series the notes generated from contracts and imported NFS-e take.</summary>
+        [Column("CD_SERIE_PADRAO_CONTRATO")]
+        public int? CodigoSeriePadraoContrato { get; set; }
     }
 }

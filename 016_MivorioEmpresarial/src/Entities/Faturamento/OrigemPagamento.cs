@@ -52,6 +52,7 @@ namespace Mivorio.Empresarial.Entities.Faturamento
         OutrasNotasEmitidas = OutrasNotas,
         OUTROS_ENTRADAS = OutrasNotas,
         NFEntrada = OutrasNotas,
+        NotaFiscalEntrada = OutrasNotas,
         LancamentoNotaFiscal = OutrasNotas,
         Pre_Venda = PreVenda,
         Itens_Pre_Venda = PreVenda,

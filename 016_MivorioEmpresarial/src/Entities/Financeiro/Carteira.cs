@@ -11,5 +11,8 @@ namespace Mivorio.Empresarial.Entities.Financeiro
 
         /// <summary>A sale's open instalments are settled when it is returned (TBL_FINANCEIRO_CARTEIRA.X_BAIXAR_PARCELA_DEVOLUCAO).</summary>
         public bool BaixarParcelaDevolucao { get; set; }
+
+        /// <summary>The payables of the wallet are paid into the entity's own current account (TBL_FINANCEIRO_CARTEIRA.X_UTILIZA_CC_ENTIDADE).</summary>
+        public bool UtilizaContaCorrenteEntidade { get; set; }
     }
 }

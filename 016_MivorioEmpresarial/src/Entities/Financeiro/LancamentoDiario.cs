@@ -1,3 +1,4 @@
+using System;
 using LinqToDB.Mapping;
 
 namespace Mivorio.Empresarial.Entities.Financeiro
@@ -13,8 +14,66 @@ namespace Mivorio.Empresarial.Entities.Financeiro
         [Column("CD_NOTA_EMITIDA")]
         public int? CodigoOutrasNotas { get; set; }
 
+        /// <summary>The other-notes screen's name for <see cref="CodigoOutrasNotas"/> (the note a return's cash entry comes from).</summary>
+        [NotColumn]
+        public int? CodigoNota { get => CodigoOutrasNotas; set => CodigoOutrasNotas = value; }
+
         /// <summary>The cash-register opening (TBL_FINANCEIRO_HISTORICO_CAIXA) the entry belongs to.</summary>
         [Column("CD_CAIXA")]
         public int? CodigoCaixa { get; set; }
+
+        // The entry's own columns (026's INSERT INTO TBL_FINANCEIRO_CONTA_CORRENTE_LANCAMENTOS_DIARIOS).
+        [Column("CD_EMPRESA")]
+        public int CodigoEmpresa { get; set; }
+
+        [Column("CD_FILIAL")]
+        public int CodigoFilial { get; set; }
+
+        [Column("CD_ENTIDADE")]
+        public int? CodigoEntidade { get; set; }
+
+        [Column("CD_CONTA_CORRENTE")]
+        public int? CodigoContaCorrente { get; set; }
+
+        /// <summary>The ledger account the incoming value is posted to.</summary>
+        [Column("CD_CONTA_ENTRADA")]
+        public string ContaEntrada { get; set; }
+
+        [Column("CD_HISTORICO")]
+        public int? CodigoHistorico { get; set; }
+
+        /// <summary>Where the entry came from (15: the return of a sale through another note).</summary>
+        [Column("CD_ORIGEM_DADOS")]
+        public int? CodigoOrigemDados { get; set; }
+
+        [Column("DT_LANCAMENTO")]
+        public DateTime DataLancamento { get; set; }
+
+        [Column("DT_CONTABIL")]
+        public DateTime? DataContabil { get; set; }
+
+        [Column("DS_OBS")]
+        public string Observacao { get; set; }
+
+        [Column("NR_DOCUMENTO")]
+        public string NumeroDocumento { get; set; }
+
+        [Column("VL_ENTRADA")]
+        public decimal ValorEntrada { get; set; }
+
+        [Column("CD_STATUS_INTEGRACAO_MIVORIO")]
+        public int? CodigoStatusIntegracaoMivorio { get; set; }
+
+        [Column("CD_USUARIO")]
+        public int CodigoUsuario { get; set; }
+
+        [Column("CD_USUARIOAT")]
+        public int CodigoUsuarioAtualizou { get; set; }
+
+        [Column("DT_CADASTRO")]
+        public DateTime DataCadastro { get; set; }
+
+        [Column("DT_ATUALIZACAO")]
+        public DateTime DataAtualizacao { get; set; }
     }
 }

@@ -27,7 +27,14 @@ namespace Mivorio.Empresarial.Entities.Materiais
         [Column("CD_ALMOXARIFADO")]
         public int? CodigoAlmoxarifado { get; set; }
 
+        [Column("CD_ITEM")]
+        public int CodigoItem { get; set; }
+
         [Column("NR_QUANTIDADE_APONTADA")]
         public decimal NumeroQuantidadeApontada { get; set; }
+
+        /// <summary>The cost of the quantity pointed.</summary>
+        [Column("VL_CUSTO_TOTAL_QUANTIDADE_APONTADA")]
+        public decimal ValorTotalQuantidadeApontada { get; set; }
     }
 }

@@ -18,6 +18,10 @@ namespace Mivorio.Empresarial.Entities.Padroes
         [Column("X_NOVO_REGISTRO_GRAVAR_DETALHAMENTO")]
         public bool NovoRegistroGravarDetalhamento { get; set; }
 
+        /// <summary>A service's identification code may equal its detail's code.</summary>
+        [Column("X_PERMITIR_COD_IDENTIFICACAO_IGUAL_DETALHAMENTO")]
+        public bool xPermitirCodIdentificacaoIgualDetalhamento { get; set; }
+
         [Column("X_PERMITIR_ITEM_DUPLICADO")]
         public bool PermitirItemDuplicado { get; set; }
 

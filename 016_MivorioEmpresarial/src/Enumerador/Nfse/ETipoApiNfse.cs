@@ -23,7 +23,9 @@ namespace Mivorio.Empresarial.Utilitarios.Enums.Faturamento
         FocusNfe = 9,
         SimplNfe = 10,
         Siga = 11,
-        LaboresPro = 12
+        LaboresPro = 12,
+        ISSOnlineApi = 13,
+        LoteRpsPsNet = 14
     }
 
     /// <summary>The Simples Nacional and special-regime choices the NFS-e settings screen lists for an emitter.</summary>

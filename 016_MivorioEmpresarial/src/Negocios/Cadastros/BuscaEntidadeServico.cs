@@ -75,9 +75,13 @@ namespace Mivorio.Empresarial.Negocios.Cadastros
             return _contexto.GetTable<Cidade>().FirstOrDefault(x => x.Codigo == codigoCidade);
         }
 
-        public Cidade BuscarEstadoPorCodigoCidade(int codigoCidade)
+        /// <summary>The state of the city.</summary>
+        public Estado BuscarEstadoPorCodigoCidade(int codigoCidade)
         {
-            return BuscarCidadeEntidade(codigoCidade);
+            return (from c in _contexto.GetTable<Cidade>()
+                    join e in _contexto.GetTable<Estado>() on c.CodigoEstado equals e.Codigo
+                    where c.Codigo == codigoCidade
+                    select e).FirstOrDefault();
         }
 
         /// <summary>The city of the registration.</summary>

@@ -8,7 +8,7 @@ using Mivorio.Empresarial.BD.Tabelas;
 namespace Mivorio.Empresarial.Negocios.Compras
 {
     /// <summary>Purchases of the company and branch: entry invoices (TBL_COMPRAS_NOTAFISCAL_ENTRADA), their items and serial numbers.</summary>
-    public class CompraServico
+    public partial class CompraServico
     {
         private readonly BancoContextoBase _contexto;
         private readonly int _codigoEmpresa;

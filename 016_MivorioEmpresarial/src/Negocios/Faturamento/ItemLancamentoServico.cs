@@ -22,7 +22,7 @@ namespace Mivorio.Empresarial.Negocios.Faturamento
     /// redone for a new payment method, the item a grouped billing checks stock for, and the serial numbers
     /// an entry's weapons need.
     /// </summary>
-    public class ItemLancamentoServico : IItemLancamentoServico
+    public partial class ItemLancamentoServico : IItemLancamentoServico
     {
         private readonly IRepositorioBase _repositorio;
 

@@ -9,7 +9,7 @@ namespace Mivorio.Empresarial.Negocios.Faturamento
     /// The sales-invoice service 026's invoice, order and quotation screens build; it holds the jobs whose rule
     /// 026's own SQL gives (the exit date and time of the invoice, as frm_Notas_Faturamento_NFSe stamps it).
     /// </summary>
-    public class NotaFiscalVendaServico
+    public partial class NotaFiscalVendaServico
     {
         private readonly IRepositorioBase _repositorio;
         private readonly BancoContextoBase _contexto;

@@ -27,11 +27,11 @@ namespace Mivorio.Empresarial.Negocios.Fcp
                 new DataParameter("material", codigoMaterial), new DataParameter("entidade", codigoEntidade)).FirstOrDefault() ?? 0m;
         }
 
-        /// <summary>The customer's state FCP-ST rate when the material and the nature calculate FCP-ST; else 0.</summary>
-        public decimal CalcularPercentualFcpSt(int codigoMaterial, int codigoCme, int codigoEntidade)
+        /// <summary>The customer's state FCP-ST rate when the material and the nature calculate FCP-ST; else percentualPadrao (0).</summary>
+        public decimal CalcularPercentualFcpSt(int codigoMaterial, int codigoCme, int codigoEntidade, decimal percentualPadrao = 0m)
         {
             if (!CalculaFcpSt(codigoMaterial, codigoCme))
-                return 0m;
+                return percentualPadrao;
             return _contexto.Consultar<decimal?>(
                 "SELECT UF.PR_FCP FROM TBL_ENTIDADES E INNER JOIN TBL_ENDERECO_CIDADES C ON C.CD_CIDADE = E.CD_CIDADE " +
                 "INNER JOIN TBL_ENDERECO_ESTADOS UF ON UF.CD_ESTADO = C.CD_ESTADO WHERE E.CD_ENTIDADE = @entidade",

@@ -20,6 +20,18 @@ namespace Mivorio.Empresarial.Negocios.Servicos
             _contexto = contexto;
         }
 
+        /// <summary>The NBS record of the code; an error when there is none.</summary>
+        public ServicoResposta<BD.Tabelas.Estoque.Cadastros.MaterialNbs> Obter(int codigo)
+        {
+            var resposta = new ServicoResposta<BD.Tabelas.Estoque.Cadastros.MaterialNbs>
+            {
+                Dados = LinqToDB.DataExtensions.GetTable<BD.Tabelas.Estoque.Cadastros.MaterialNbs>(_contexto).FirstOrDefault(n => n.Codigo == codigo)
+            };
+            if (resposta.Dados == null)
+                Erro(resposta, nameof(BD.Tabelas.Estoque.Cadastros.MaterialNbs.Codigo), "NBS não encontrada.");
+            return resposta;
+        }
+
         public ServicoResposta<int> Gravar(MaterialNbsDto materialNbs)
         {
             var resposta = new ServicoResposta<int>();

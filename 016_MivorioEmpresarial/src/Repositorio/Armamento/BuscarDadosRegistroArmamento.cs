@@ -13,7 +13,7 @@ namespace Mivorio.Empresarial.Repositorio.Armamento
     /// The customers' firearm registrations (TBL_REGISTRO_ARMAMENTO) of the company's branch: the searches the
     /// registration screen opens, its grid, the scanned copies it stores and the material's firearm control.
     /// </summary>
-    public class BuscarDadosRegistroArmamento
+    public partial class BuscarDadosRegistroArmamento
     {
         private readonly int _codigoFilial;
         private readonly int _codigoEmpresa;

@@ -22,6 +22,15 @@ namespace Mivorio.Empresarial.Repositorio.ConfiguracoesBanco
             return _repositorio.BuscarPorQuery<int?>("SELECT CAST(FULLTEXTSERVICEPROPERTY('IsFullTextInstalled') AS INT)") == 1;
         }
 
+        /// <summary>
+        /// The seconds the application server takes to apply a posting (TBL_CONFIGURACOES_SERVER_APP.NR_SEGUNDOS_SERVIDOR_APLICACAO);
+        /// the screens wait that long for stock and cost updates; 0 when not set.
+        /// </summary>
+        public int BuscarSegundosServidor()
+        {
+            return _repositorio.BuscarPorQuery<int?>("SELECT TOP 1 NR_SEGUNDOS_SERVIDOR_APLICACAO FROM DBO.TBL_CONFIGURACOES_SERVER_APP") ?? 0;
+        }
+
         /// <summary>The date format (dmy, mdy...) of the session's language.</summary>
         public string BuscarBancoConfiguracaoFormatoData()
         {

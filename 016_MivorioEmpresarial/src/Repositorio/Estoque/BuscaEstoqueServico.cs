@@ -7,7 +7,7 @@ using Mivorio.Empresarial.BD.Tabelas.Estoque;
 namespace Mivorio.Empresarial.Repositorio.Estoque
 {
     /// <summary>Stock of the products sent to the sales-force service.</summary>
-    public class BuscaEstoqueServico
+    public partial class BuscaEstoqueServico
     {
         private readonly BancoContextoBase _contexto;
 

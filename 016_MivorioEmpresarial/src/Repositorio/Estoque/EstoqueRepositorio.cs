@@ -8,7 +8,7 @@ using Mivorio.Empresarial.DBO;
 namespace Mivorio.Empresarial.Repositorio.Estoque
 {
     /// <summary>The stock reads of the requisition, armament and serial-number screens.</summary>
-    public class EstoqueRepositorio
+    public partial class EstoqueRepositorio
     {
         public EstoqueRepositorio(IRepositorioBase repositorio)
         {

@@ -43,5 +43,17 @@ namespace Mivorio.Empresarial.Repositorio.Faturamentos
                 "FROM TBL_ORDEM_SERVICO WHERE CD_ORDEM = @ordem",
                 new DataParameter("ordem", codigoOrdem)).FirstOrDefault();
         }
+
+        /// <summary>The content declaration (TBL_DCE) of the entry, or null.</summary>
+        public BD.Tabelas.Faturamento.DCe.Dce ObterDce(int codigoLancamento)
+        {
+            return _contexto.GetTable<BD.Tabelas.Faturamento.DCe.Dce>().FirstOrDefault(x => x.Codigo == codigoLancamento);
+        }
+
+        /// <summary>The sale's export data (TBL_NOTAS_FATURAMENTO_EXPORTACAO), the first recorded; null when it has none.</summary>
+        public NotasVendaInformacoesExportacao BuscarInformacaoExportacao(int codigoLancamento)
+        {
+            return _contexto.GetTable<NotasVendaInformacoesExportacao>().Where(x => x.CodigoLancamento == codigoLancamento).OrderBy(x => x.CodigoItem).FirstOrDefault();
+        }
     }
 }

@@ -34,6 +34,12 @@ namespace Mivorio.Empresarial.Repositorio.Filiais
             return _contexto.InserirOuAtualizarObjeto(localRetirada);
         }
 
+        /// <summary>The branch's default pickup location (X_LOCAL_RETIRADA_PADRAO), or null when it has none.</summary>
+        public LocalRetirada BuscarLocalRetiradaPadraoFilial(int codigoFilial)
+        {
+            return _contexto.GetTable<LocalRetirada>().Where(x => x.CodigoFilial == codigoFilial && x.LocalRetiradaPadrao).OrderBy(x => x.CodigoItem).FirstOrDefault();
+        }
+
         /// <summary>The city with that code, or null.</summary>
         public Cidade BuscarCidade(int codigoCidade)
         {

@@ -9,6 +9,13 @@ namespace Mivorio.Empresarial.Repositorio.Financeiro
     [Table("TBL_FINANCEIRO_FORMAS_PAGAMENTO")]
     public class FinanceiroFormasPagamento
     {
+        [Column("CD_FORMA_PAGAMENTO"), PrimaryKey]
+        public int cdFormaPagamento { get; set; }
+
+        /// <summary>The accounting table the method's PDV receipts are posted with (CD_TABELA_CONTABIL_PDV).</summary>
+        [Column("CD_TABELA_CONTABIL_PDV")]
+        public int? cdTabelaContabilPdv { get; set; }
+
         [Column("VL_ADICIONAL_PARCELAS")]
         public decimal vlAdicionalParcelas { get; set; }
 

@@ -19,5 +19,12 @@ namespace Mivorio.Empresarial.Repositorio.Padroes
             using (var contexto = new BancoContexto())
                 return contexto.GetTable<ConfiguracoesPadraoSistema>().FirstOrDefault();
         }
+
+        /// <summary>The licence row (the first by CD_ID, as the main window reads it); an empty one when the table has none.</summary>
+        public ConfiguracoesPersonalizacao ObterConfiguracoesPersonalizacao()
+        {
+            using (var contexto = new BancoContexto())
+                return contexto.GetTable<ConfiguracoesPersonalizacao>().OrderBy(c => c.Codigo).FirstOrDefault() ?? new ConfiguracoesPersonalizacao();
+        }
     }
 }

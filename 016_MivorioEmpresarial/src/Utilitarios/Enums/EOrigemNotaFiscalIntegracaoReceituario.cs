@@ -6,5 +6,7 @@ namespace Mivorio.Empresarial.Utilitarios.Enums
     /// </summary>
     public enum EOrigemNotaFiscalIntegracaoReceituario
     {
+        /// <summary>A sales invoice (TBL_NOTAS_FATURAMENTO).</summary>
+        NotaFaturamento = 1
     }
 }

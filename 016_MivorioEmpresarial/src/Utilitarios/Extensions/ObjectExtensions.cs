@@ -8,7 +8,7 @@ namespace System
         /// <summary>
         /// True for null, DBNull and blank text; with zeroVazio also for a numeric zero (0, "0,00").
         /// </summary>
-        public static bool IsNullOrEmpty(this object valor, bool zeroVazio)
+        public static bool IsNullOrEmpty(this object valor, bool zeroVazio = false)
         {
             if (valor == null || valor is DBNull) return true;
             var texto = Convert.ToString(valor, CultureInfo.CurrentCulture);

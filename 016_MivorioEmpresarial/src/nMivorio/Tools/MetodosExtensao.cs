@@ -31,6 +31,19 @@ namespace nMivorio.Tools
             return texto.Substring(0, inicio - 1) + campo + texto.Substring(fim);
         }
 
+        /// <summary>
+        /// Writes valor into positions inicio..fim of a fixed-width line, filled to the width with the fill character: after the value
+        /// when preencherADireita, before it otherwise (numbers with "0"); a longer value keeps its first characters.
+        /// </summary>
+        public static string PreencherValorNaLinha(this string linha, int inicio, int fim, object valor, object caractere, bool preencherADireita)
+        {
+            int tamanho = fim - inicio + 1;
+            var texto = Convert.ToString(valor ?? string.Empty, CultureInfo.CurrentCulture);
+            var preenchimento = (Convert.ToString(caractere ?? " ", CultureInfo.InvariantCulture) + " ")[0];
+            texto = preencherADireita ? texto.PadRight(tamanho, preenchimento) : texto.PadLeft(tamanho, preenchimento);
+            return PreencherValorNaLinha(linha, inicio, fim, texto.Substring(0, tamanho));
+        }
+
         /// <summary>The text as an int; 0 when it is empty or not a number ("12,0" gives 12).</summary>
         public static int ToInt(this string valor)
         {

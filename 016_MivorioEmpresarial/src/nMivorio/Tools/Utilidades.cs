@@ -33,6 +33,12 @@ namespace nMivorio.Tools
             return preencherADireita ? texto.PadRight(tamanho, preenchimento) : texto.PadLeft(tamanho, preenchimento);
         }
 
+        /// <summary>The field's new value: valor padded to tamanho as the other Preencher does (the field's current value is replaced).</summary>
+        public static string Preencher(string campoAtual, object valor, int tamanho, bool preencherADireita, bool preencherComBrancos)
+        {
+            return Preencher(valor, tamanho, preencherADireita, preencherComBrancos);
+        }
+
         /// <summary>Modulo 10 digit: weights 2,1,2... from the right, digit sums of products, 10 - remainder (10 gives 0).</summary>
         public static int Mod10(string numero)
         {
@@ -80,6 +86,42 @@ namespace nMivorio.Tools
         public static bool estaContido(object valor, IEnumerable<int> lista)
         {
             return valor != null && !(valor is DBNull) && lista.Contains(Convert.ToInt32(valor));
+        }
+
+        /// <summary>
+        /// Checks a slip's barcode (44 digits: the bank's general digit at position 5, or a utility bill's at position 4) or its
+        /// typed line (47 digits of a bank slip, 48 of a utility bill). Other characters than digits are ignored.
+        /// </summary>
+        public static bool ValidarCodigoBarras(string codigoBarras)
+        {
+            var d = new string((codigoBarras ?? string.Empty).Where(char.IsDigit).ToArray());
+            if (d.Length == 47) return ValidarLinhaDigitavel(d);
+            if (d.Length == 48) return Enumerable.Range(0, 4).All(b => DigitoConcessionaria(d[2], d.Substring(b * 12, 11)) == d[b * 12 + 11] - '0');
+            if (d.Length != 44) return false;
+            return DigitoEsperado(d) == d[d[0] == '8' ? 3 : 4] - '0';
+        }
+
+        /// <summary>The barcode's expected general digit, as a line to show under the invalid-barcode message; empty when the length is wrong.</summary>
+        public static string VerificarDigito(string codigoBarras)
+        {
+            var d = new string((codigoBarras ?? string.Empty).Where(char.IsDigit).ToArray());
+            if (d.Length == 47) d = d.Substring(0, 4) + d.Substring(32, 15) + d.Substring(4, 5) + d.Substring(10, 10) + d.Substring(21, 10);
+            else if (d.Length == 48) d = d.Substring(0, 11) + d.Substring(12, 11) + d.Substring(24, 11) + d.Substring(36, 11);
+            if (d.Length != 44) return "O código deve ter 44, 47 ou 48 dígitos.";
+            return $"Dígito verificador esperado: {DigitoEsperado(d)}";
+        }
+
+        private static int DigitoEsperado(string barras)
+        {
+            if (barras[0] == '8')
+                return DigitoConcessionaria(barras[2], barras.Substring(0, 3) + barras.Substring(4));
+            int geral = 11 - SomaMod11(barras.Substring(0, 4) + barras.Substring(5), 9) % 11;
+            return geral == 0 || geral == 10 || geral == 11 ? 1 : geral;
+        }
+
+        private static int DigitoConcessionaria(char identificadorValor, string numero)
+        {
+            return identificadorValor == '6' || identificadorValor == '7' ? Mod10(numero) : Mod11(numero, 9);
         }
 
         private static int SomaMod11(string numero, int pesoMaximo)

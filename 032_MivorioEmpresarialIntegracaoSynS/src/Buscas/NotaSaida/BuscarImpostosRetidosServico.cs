@@ -2,6 +2,7 @@ using Mivorio.Empresarial.BD;
 using Mivorio.Empresarial.BD.Tabelas;
 using Mivorio.Empresarial.IntegracaoSyn.Entidades;
 using Mivorio.Empresarial.Entities.Impostos;
+using Imposto = Mivorio.Empresarial.BD.Tabelas.Imposto;
 using Mivorio.Empresarial.Repositorio.Faturamentos;
 using Mivorio.IntegracaoSyn.Entidades.Lancamentos.Base;
 using System;

@@ -11,5 +11,9 @@ namespace Mivorio.Empresarial.BD.Tabelas.Contabilidade
 
         [Column("DS_TABELA_CONTABIL")]
         public string Descricao { get; set; }
+
+        /// <summary>A title's settlement is posted on its own, without the title's other entries.</summary>
+        [Column("X_CONTABILIZAR_APENAS_BAIXA")]
+        public bool ContabilizarApenasBaixa { get; set; }
     }
 }

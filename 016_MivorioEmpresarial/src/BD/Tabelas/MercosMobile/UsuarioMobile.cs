@@ -22,6 +22,10 @@ namespace Mivorio.Empresarial.BD.Tabelas.MercosMobile
         [Column("CD_MOBILE_API")]
         public int CodigoMobileApi { get; set; }
 
+        /// <summary>When the link was made; the database stamps it on insert.</summary>
+        [Column("DT_INTEGRACAO", SkipOnInsert = true, SkipOnUpdate = true)]
+        public DateTime DataIntegracao { get; set; }
+
         [NotColumn]
         public string NomeUsuario { get; set; }
         /// <summary>The linked user's code, for BuscarUsuarioServico.BuscarUsuarioId.</summary>

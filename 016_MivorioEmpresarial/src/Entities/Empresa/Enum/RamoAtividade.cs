@@ -7,6 +7,12 @@ namespace Mivorio.Empresarial.Entities.Empresa.Enum
         Importacao = 1,
         ComercioDeCombustiveis = 2,
         SetorPublico = 3,
-        OrganizacoesInternacionais = 4
+        OrganizacoesInternacionais = 4,
+
+        /// <summary>
+        /// A border TalroLix shop: 13 is its code in 026's company type list (frm_Empresa's cmb_Tipo_Empresa, NR_TIPO_EMPRESA
+        /// "13 - TalroLix de Fronteira"); the simplified sale screen hides the tax value panels for it.
+        /// </summary>
+        TALROLIX = 13
     }
 }

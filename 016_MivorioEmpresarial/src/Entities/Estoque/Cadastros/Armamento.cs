@@ -2,14 +2,9 @@ using LinqToDB.Mapping;
 
 namespace Mivorio.Empresarial.Entities.Estoque.Cadastros
 {
-    /// <summary>A firearm registration (TBL_ARMAMENTO) of a product; a product has at most one.</summary>
+    /// <summary>A firearm registration (TBL_ARMAMENTO) of a product; a product has at most one (BD.Tabelas.Armamento.Armamento).</summary>
     [Table("TBL_ARMAMENTO")]
-    public class Armamento
+    public class Armamento : Mivorio.Empresarial.BD.Tabelas.Armamento.Armamento
     {
-        [Column("CD_CODIGO"), PrimaryKey, Identity]
-        public int Codigo { get; set; }
-
-        [Column("CD_PRODUTO")]
-        public int CodigoProduto { get; set; }
     }
 }

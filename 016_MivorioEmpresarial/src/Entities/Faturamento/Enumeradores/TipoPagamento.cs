@@ -12,5 +12,11 @@ namespace Mivorio.Empresarial.Entities.Faturamento.Enumeradores
         Pagar = 2,
         AVista = 3,
         APrazo = 4,
+
+        /// <summary>A daily cash entry (not a title): the NFS-e import's cash-register update takes its branch; never written.</summary>
+        ALancamento = 5,
+
+        /// <summary>A settlement of an order's account (the orders' collective print generates its payments with it); the next free code, as no SQL names one.</summary>
+        Acerto = 6,
     }
 }

@@ -1,3 +1,4 @@
+using System;
 using LinqToDB.Mapping;
 
 namespace Mivorio.Empresarial.Entities.Faturamento.Nota_Fiscal
@@ -20,5 +21,21 @@ namespace Mivorio.Empresarial.Entities.Faturamento.Nota_Fiscal
 
         [Column("DS_NR_SERIE")]
         public string NumeroDsSerie { get; set; }
+
+        /// <summary>The serial number (<see cref="NumeroDsSerie"/>) under the name the order import copies it by.</summary>
+        [NotColumn]
+        public string NumeroSerie { get => NumeroDsSerie; set => NumeroDsSerie = value; }
+
+        [Column("CD_USUARIO")]
+        public int CodigoUsuario { get; set; }
+
+        [Column("CD_USUARIOAT")]
+        public int CodigoUsuarioAtualizou { get; set; }
+
+        [Column("DT_CADASTRO")]
+        public DateTime DataCadastro { get; set; }
+
+        [Column("DT_ATUALIZACAO")]
+        public DateTime DataAtualizacao { get; set; }
     }
 }

@@ -12,6 +12,10 @@ namespace Mivorio.Empresarial.Entities.Faturamento.Outras_Notas
         [Column("CD_NOTA")]
         public int CodigoNota { get; set; }
 
+        /// <summary>The note (<see cref="CodigoNota"/>, CD_NOTA) under the name the serial-number manager reads.</summary>
+        [NotColumn]
+        public int CodigoLancamento { get => CodigoNota; set => CodigoNota = value; }
+
         [Column("CD_ITEM")]
         public int CodigoItem { get; set; }
 

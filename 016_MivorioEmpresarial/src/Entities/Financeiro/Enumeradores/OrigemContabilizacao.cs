@@ -21,6 +21,15 @@ namespace Mivorio.Empresarial.Entities.Financeiro.Enumeradores
         DescontosReceber = 13,
         ManutencaoCheques = 14,
         TransferenciaBancariaCentroCusto = 15,
-        TransferenciaContabilCentroCusto = 16
+        TransferenciaContabilCentroCusto = 16,
+
+        // The settlements 026 posts, valued by the ledger's origin codes (calviFen OrigemDoLancamento,
+        // as jalneMex.Contabilizacao.OrigemContabilizacao names them): 5 payables settled, 6 receivables
+        // settled, 9 receivables of a sales invoice settled. They share values with the Syn members above.
+        BaixaTitulosAPagar = 5,
+        BaixaTitulos = 6,
+        Baixa = 6,
+        frm_Financeiro_Baixa_Titulos_Baixa_Multipla = 6,
+        NotaFaturamentoCostumizada = 9
     }
 }

@@ -6,7 +6,7 @@ using Mivorio.Empresarial.DBO;
 namespace Mivorio.Empresarial.Negocios.Faturamento.Outras_Notas
 {
     /// <summary>The other-notes service 026's NF-e import and other-notes export screens build (TBL_NOTAS_EMITIDAS_ITENS).</summary>
-    public class OutrasNotasServico
+    public partial class OutrasNotasServico
     {
         private readonly IRepositorioBase _repositorio;
         private readonly BancoContextoBase _contexto;

@@ -8,5 +8,7 @@ namespace Mivorio.Empresarial.Negocios.Servicos.Interfaces
         ServicoResposta<int> Gravar(MaterialNbsDto materialNbs);
 
         ServicoResposta Excluir(int codigo);
+
+        ServicoResposta<BD.Tabelas.Estoque.Cadastros.MaterialNbs> Obter(int codigo);
     }
 }

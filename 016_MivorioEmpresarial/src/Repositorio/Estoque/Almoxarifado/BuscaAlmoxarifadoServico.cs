@@ -12,7 +12,7 @@ namespace Mivorio.Empresarial.Repositorio.Estoque.Almoxarifado
     /// (TBL_USUARIOS_GRUPO_ACESSOS_ALMOXARIFADO), with the warehouses' names (TBL_MATERIAIS_ALMOXARIFADO.DS_ALMOXARIFADO),
     /// as the access screens list, grant and revoke them.
     /// </summary>
-    public class BuscaAlmoxarifadoServico
+    public partial class BuscaAlmoxarifadoServico
     {
         private readonly BancoContextoBase _contexto;
 

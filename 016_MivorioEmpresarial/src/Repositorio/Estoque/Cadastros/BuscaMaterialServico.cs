@@ -14,7 +14,7 @@ namespace Mivorio.Empresarial.Repositorio.Estoque.Cadastros
     /// Products as the sales-force integration (034) reads them: the products of a branch to send, their
     /// links to the service (MaterialIntegracaoApi), categories, images, ICMS-ST settings and natures.
     /// </summary>
-    public class BuscaMaterialServico
+    public partial class BuscaMaterialServico
     {
         private readonly BancoContextoBase _contexto;
 

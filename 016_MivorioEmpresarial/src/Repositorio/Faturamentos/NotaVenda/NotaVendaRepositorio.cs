@@ -1,6 +1,7 @@
 using System.Collections.Generic;
 using System.Linq;
 using LinqToDB;
+using LinqToDB.Data;
 using Mivorio.Empresarial.BD;
 using Mivorio.Empresarial.BD.Tabelas;
 using Mivorio.Empresarial.DBO;
@@ -28,6 +29,18 @@ namespace Mivorio.Empresarial.Repositorio.Faturamentos.NotaVenda
         {
             using (var contexto = new BancoContexto())
                 return contexto.GetTable<NotaFiscalItens>().Where(x => x.CodigoLancamento == codigoLancamento).OrderBy(x => x.CodigoItem).ToList();
+        }
+
+        /// <summary>
+        /// Gives the item (CD_ID) of the note table (TBL_NOTAS_FATURAMENTO_ITENS or TBL_NOTAS_EMITIDAS_ITENS) the chosen
+        /// nature of operation and its ICMS rate, as the future-delivery screen changes it.
+        /// </summary>
+        public void AtualizaCmeItemEntregaFutura(string tabela, int codigoCme, string descricaoCme, int codigoItem, double aliquotaIcms)
+        {
+            using (var contexto = new BancoContexto())
+                contexto.Execute($"UPDATE DBO.{tabela} SET CD_CME = @cme, DS_CME = @descricao, AL_ICMS = @aliquota WHERE CD_ID = @item",
+                    new LinqToDB.Data.DataParameter("cme", codigoCme), new LinqToDB.Data.DataParameter("descricao", descricaoCme ?? ""),
+                    new LinqToDB.Data.DataParameter("aliquota", aliquotaIcms), new LinqToDB.Data.DataParameter("item", codigoItem));
         }
     }
 }

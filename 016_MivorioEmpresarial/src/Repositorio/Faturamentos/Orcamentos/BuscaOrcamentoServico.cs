@@ -1,6 +1,7 @@
 using System;
 using System.Collections.Generic;
 using System.Linq;
+using LinqToDB;
 using LinqToDB.Data;
 using Mivorio.Empresarial.BD;
 using Mivorio.Empresarial.Dominio.Entidades;
@@ -43,6 +44,16 @@ namespace Mivorio.Empresarial.Repositorio.Faturamentos.Orcamentos
             return _contexto.Consultar<OrcamentoItem>(
                 "SELECT CD_ORCAMENTO AS CodigoOrcamento, CD_ITEM AS CodigoItem, CD_MATERIAL AS CodigoMaterial, CD_CME AS CodigoCme, NR_QUANTIDADE AS Quantidade " +
                 "FROM TBL_ORCAMENTOS_ITENS WHERE CD_ORCAMENTO = @orcamento ORDER BY CD_ITEM",
+                new DataParameter("orcamento", codigoOrcamento));
+        }
+
+        /// <summary>
+        /// Recomputes the discount value of the quotation's items from their discount share after the price table changed
+        /// (VL_DESCONTO = unit price x quantity x PR_DESCONTO / 100, to cents).
+        /// </summary>
+        public void AtualizaValoresDescontoItens(int codigoOrcamento)
+        {
+            _contexto.Execute("UPDATE TBL_ORCAMENTOS_ITENS SET VL_DESCONTO = ROUND(VL_UNITARIO * NR_QUANTIDADE * ISNULL(PR_DESCONTO, 0) / 100, 2) WHERE CD_ORCAMENTO = @orcamento",
                 new DataParameter("orcamento", codigoOrcamento));
         }
     }

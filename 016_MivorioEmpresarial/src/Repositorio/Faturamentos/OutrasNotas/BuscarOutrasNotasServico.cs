@@ -7,7 +7,7 @@ using Mivorio.Empresarial.BD.Tabelas;
 namespace Mivorio.Empresarial.Repositorio.Faturamentos.OutrasNotas
 {
     /// <summary>The other issued notes (TBL_NOTAS_EMITIDAS) as the other-notes and import screens read them.</summary>
-    public class BuscarOutrasNotasServico
+    public partial class BuscarOutrasNotasServico
     {
         private readonly BancoContextoBase _contexto;
 

@@ -49,6 +49,13 @@ namespace Mivorio.Empresarial.Repositorio.Faturamentos.OutrasNotas
                                .OrderBy(x => x.CodigoItem).ToList();
         }
 
+        /// <summary>Every serial number given to the note's items.</summary>
+        public List<OutrasNotasItensNumeroSerie> ObterOutrasNotasItensNumeroSerie(int codigoNota)
+        {
+            using (var contexto = new BancoContexto())
+                return contexto.GetTable<OutrasNotasItensNumeroSerie>().Where(x => x.CodigoNota == codigoNota).OrderBy(x => x.CodigoItemNf).ThenBy(x => x.CodigoItem).ToList();
+        }
+
         /// <summary>Removes the serial numbers given to the note's item of that material.</summary>
         public void RemoverItensNumeroSerieOutrasNotas(int codigoNota, int codigoItem, int codigoMaterial)
         {

@@ -14,6 +14,53 @@ namespace Mivorio.Empresarial.Utilitarios.Enums.Faturamento
         Finalizado = 4,
         Autorizada = 5,
         DevolucaoVenda = 6,
-        PagamentoRecalculado = 7
+        PagamentoRecalculado = 7,
+
+        // The names 026's screens test. Their values follow 026's own SQL on CD_STATUS of
+        // TBL_NOTAS_FATURAMENTO and TBL_NOTAS_EMITIDAS: a new entry is written with 1, invoicing
+        // writes 2 (with DT_SAIDA), cancelling or a denied NF-e writes 4. These share values with
+        // the members above (Cancelado = 2 and Finalizado = 4 are read so by other parts).
+
+        /// <summary>Not saved yet: the entry is being added.</summary>
+        Add = 0,
+        Pendente = 1,
+        EmAberto = 1,
+        NaoBaixado = 1,
+        NotaSalva = 1,
+        PreNota = 1,
+        PreVenda = 1,
+        Previa = 1,
+        Faturado = 2,
+        Faturada = 2,
+        Faturamento = 2,
+        FaturadoEstoque = 2,
+        FaturadoEntregue = 2,
+        LancamentoFaturado = 2,
+        MovimentoFaturado = 2,
+        FinalizadoParcial = 2,
+        Fechado = 2,
+        Fechada = 2,
+        Confirmado = 2,
+        Confirmada = 2,
+        Lancado = 2,
+        Lancada = 2,
+        Emitida = 2,
+        Gravado = 2,
+        Liberado = 2,
+        Aprovar = 2,
+        Baixado = 2,
+        Recebido = 2,
+        Importado = 2,
+        Importada = 2,
+        RPS = 2,
+        Transmitida = 2,
+        Enviado = 2,
+        Manifestado = 2,
+        ContingenciaFSDA = 2,
+        EmiteECCF_FiscalizaCFID = 2,
+        CartaCorrecaoAutorizada = 2,
+        CancelamentoAutorizado = 4,
+        NFeSCancelada = 4,
+        Inutilizada = 4
     }
 }

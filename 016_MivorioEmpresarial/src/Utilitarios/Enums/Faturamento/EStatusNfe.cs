@@ -8,6 +8,8 @@ namespace Mivorio.Empresarial.Utilitarios.Enums.Faturamento
     public enum EStatusNfe
     {
         NaoEnviada = 0,
+        /// <summary>The invoice was settled (the launch's Baixado, 2).</summary>
+        Baixado = 2,
         Autorizada = 100,
         Cancelada = 101,
         Inutilizada = 102,

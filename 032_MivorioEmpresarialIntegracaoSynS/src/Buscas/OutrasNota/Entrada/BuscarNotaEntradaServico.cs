@@ -10,6 +10,7 @@ using System.Collections.Generic;
 using System.Linq;
 using Mivorio.Empresarial.Entities.Empresa.Enum;
 using Mivorio.Empresarial.Entities.Impostos;
+using Imposto = Mivorio.Empresarial.BD.Tabelas.Imposto;
 
 namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.OutrasNota.Entrada
 {

@@ -7,5 +7,9 @@ namespace Mivorio.Empresarial.BD.Tabelas.Estoque.Cadastros
     {
         [Column("X_INTEIRA")]
         public bool Inteira { get; set; }
+
+        /// <summary>How many of the base unit one of this unit holds.</summary>
+        [Column("NR_FATOR_CONVERSAO")]
+        public decimal? FatorConversao { get; set; }
     }
 }

@@ -20,5 +20,11 @@ namespace Mivorio.Empresarial.BD.Tabelas.Estoque.ContagemEstoque
 
         [Column("DT_ATUALIZACAO")]
         public DateTime? DataAtualizacao { get; set; }
+
+        [Column("DS_MATERIAL")]
+        public string DescricaoMaterial { get; set; }
+
+        [Column("DS_UNIDADE")]
+        public string DescricaoUnidade { get; set; }
     }
 }

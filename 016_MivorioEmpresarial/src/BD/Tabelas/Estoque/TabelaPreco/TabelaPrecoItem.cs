@@ -5,7 +5,7 @@ namespace Mivorio.Empresarial.BD.Tabelas.Estoque.TabelaPreco
 {
     /// <summary>Price of a product in a price list (TBL_TABELA_PRECOS_ITENS).</summary>
     [Table("TBL_TABELA_PRECOS_ITENS")]
-    public class TabelaPrecoItem
+    public partial class TabelaPrecoItem
     {
         [Column("CD_TABELA_PRECO"), PrimaryKey]
         public int CodigoTabelaPreco { get; set; }

@@ -21,5 +21,15 @@ namespace Mivorio.Empresarial.BD.Tabelas.Faturamento.Pedidos
 
         [Column("DS_NR_SERIE")]
         public string NumeroDsSerie { get; set; }
+
+        /// <summary>The serial number (<see cref="NumeroDsSerie"/>) under the name the order import copies it by.</summary>
+        [NotColumn]
+        public string NumeroSerie { get => NumeroDsSerie; set => NumeroDsSerie = value; }
+
+        [Column("CD_USUARIO")]
+        public int CodigoUsuario { get; set; }
+
+        [Column("CD_USUARIOAT")]
+        public int CodigoUsuarioAtualizou { get; set; }
     }
 }

@@ -4,6 +4,9 @@ namespace Mivorio.Empresarial.Entities.Exportacoes.Siproquin.Enum
     public enum TipoNota
     {
         Entrada = 0,
-        Saida = 1
+        Saida = 1,
+
+        /// <summary>The other notes screen's name for its (outgoing) note, as its other call passes Saida.</summary>
+        NotaFiscal = Saida
     }
 }
