@@ -27,9 +27,9 @@ Public Class TelasTests
         End Try
     End Function
 
-    ''' <summary>A screen that reads the database while it is built needs the login's connection, which this test has not.</summary>
+    ''' <summary>A screen that reads the database while it is built needs the login's database, whose tables this test has not.</summary>
     Private Shared Function Precisa_Banco(Causa As Exception) As Boolean
-        Return Causa.Message.Contains("Empresarial")
+        Return Causa.Message.Contains("Empresarial") OrElse Causa.GetType().Name = "PostgresException"
     End Function
 
     <Fact>
