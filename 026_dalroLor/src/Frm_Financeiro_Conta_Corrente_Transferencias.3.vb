@@ -596,7 +596,7 @@ Partial Public Class frm_Financeiro_Conta_Corrente_Transferencias
 
                 Get_Exportacao_Arquivos("frm_Integracao_WS_Mivorio_Tributario", False)
 
-                _integracaoFiscais.LctoCtb_Lancamentos_Diarios_Transferencias(CInt(lbl_Cod.Text), True)
+                _integracaoFiscais.LctoCtb_Lancamentos_Diarios_Transferencias(CInt(lbl_Cod.Text), True, True)
             End If
 
             frm_Principal.st_Status.Text = "Pronto."

@@ -369,7 +369,7 @@ Partial Public Class frm_Orcamentos_Gerar_Dados_Automaticos
                     Call Get_Exportacao_Arquivos("frm_Integracao_WS_Mivorio_Tributario", False)
 
                     If Not X_Gerar_Outras Then
-                        Mivorio_Tributario.LctoFisSai_Faturamento(Cod_Lancamento_NF, True)
+                        Mivorio_Tributario.LctoFisSai_Faturamento(Cod_Lancamento_NF, True, True)
                     Else
                         Mivorio_Tributario.LctoFisSai_Outras_Notas_Saidas(Cod_Lancamento_NF, True)
                     End If

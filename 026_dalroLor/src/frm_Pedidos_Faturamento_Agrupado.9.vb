@@ -289,7 +289,7 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
 
                     If X_Gerar_Outras = False Then
 
-                        Mivorio_Tributario.LctoFisSai_Faturamento(Cod_Lancamento_NF, True)
+                        Mivorio_Tributario.LctoFisSai_Faturamento(Cod_Lancamento_NF, True, True)
 
                     Else
 
