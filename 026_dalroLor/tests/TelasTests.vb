@@ -46,6 +46,8 @@ Public Class TelasTests
         Dim Tipos = Carregados.Where(AddressOf E_Tela).ToList()
 
         Tela_Teste.Executar(Sub()
+                                ' The program's modules start before its screens (they open their data context then).
+                                Runtime.CompilerServices.RuntimeHelpers.RunClassConstructor(GetType(Funcoes).TypeHandle)
                                 For Each Classe As Type In Tipos
                                     Try
                                         Using Tela = CType(Activator.CreateInstance(Classe), Form)
