@@ -140,7 +140,7 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
 
 #Region "Empresa"
 
-    Private Sub txt_Empresa_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Empresa_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Empresa.GotFocus
         Try
             Call Procedures.ComFocus(Me, txt_Empresa, "Código da Empresa.", 1)
         Catch ex As Exception
@@ -148,7 +148,7 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
         End Try
     End Sub
 
-    Private Sub txt_Empresa_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Empresa_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Empresa.LostFocus
         Try
             Call Procedures.SemFocus(Me, txt_Empresa, 1)
         Catch ex As Exception
@@ -156,11 +156,11 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
         End Try
     End Sub
 
-    Private Sub txt_Empresa_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Empresa_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Empresa.KeyPress
         e.KeyChar = Convert.ToChar(Funcoes.NumerosP(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Empresa_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Empresa_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_Empresa.KeyDown
         Try
             ' The lookup key opens the same search window as the button next to the field.
             If e.KeyCode = Variaveis.Cd_Campo_Pesq Then
@@ -242,7 +242,7 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
 
 #Region "Filial"
 
-    Private Sub txt_Filial_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Filial_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Filial.GotFocus
         Try
             Call Procedures.ComFocus(Me, txt_Filial, "Código da Filial.", 1)
         Catch ex As Exception
@@ -250,7 +250,7 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
         End Try
     End Sub
 
-    Private Sub txt_Filial_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Filial_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Filial.LostFocus
         Try
             Call Procedures.SemFocus(Me, txt_Filial, 1)
         Catch ex As Exception
@@ -258,11 +258,11 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
         End Try
     End Sub
 
-    Private Sub txt_Filial_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Filial_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Filial.KeyPress
         e.KeyChar = Convert.ToChar(Funcoes.NumerosP(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Filial_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Filial_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_Filial.KeyDown
         Try
             If e.KeyCode = Variaveis.Cd_Campo_Pesq Then
                 Call btn_Filial_Click(sender, e)
@@ -336,7 +336,7 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
 
 #Region "Entidade"
 
-    Private Sub txt_Entidade_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Entidade_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Entidade.GotFocus
         Try
             Call Procedures.ComFocus(Me, txt_Entidade, "Código da Entidade.", 1)
         Catch ex As Exception
@@ -344,7 +344,7 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
         End Try
     End Sub
 
-    Private Sub txt_Entidade_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Entidade_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Entidade.LostFocus
         Try
             Call Procedures.SemFocus(Me, txt_Entidade, 1)
         Catch ex As Exception
@@ -352,11 +352,11 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
         End Try
     End Sub
 
-    Private Sub txt_Entidade_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Entidade_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Entidade.KeyPress
         e.KeyChar = Convert.ToChar(Funcoes.NumerosP(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Entidade_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Entidade_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_Entidade.KeyDown
         Try
             If e.KeyCode = Variaveis.Cd_Campo_Pesq Then
                 Call btn_Entidade_Click(sender, e)
@@ -369,7 +369,7 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
     ''' <summary>
     ''' Same rules as the company check, against TBL_ENTIDADES.
     ''' </summary>
-    Private Sub txt_Entidade_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Entidade_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Entidade.Validating
         Try
             If txt_Entidade.Text = Variaveis.txt_DescCampo Then Exit Sub
 
@@ -425,22 +425,22 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
 
 #Region "Datas da Pesquisa"
 
-    Private Sub txt_DtInicial_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_DtInicial_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DtInicial.GotFocus
         Call Procedures.ComFocus(Me, txt_DtInicial, "Data Inicial.", 0)
     End Sub
 
-    Private Sub txt_DtInicial_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_DtInicial_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DtInicial.LostFocus
         Call Procedures.SemFocus(Me, txt_DtInicial, 1)
     End Sub
 
-    Private Sub txt_DtInicial_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_DtInicial_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_DtInicial.KeyPress
         e.KeyChar = Convert.ToChar(Funcoes.Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
     ''' <summary>
     ''' Formats and checks the start date, then moves the end date along with it.
     ''' </summary>
-    Private Sub txt_DtInicial_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_DtInicial_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_DtInicial.Validating
         Try
             If Trim(txt_DtInicial.Text) <> "" Then
                 ' An invalid date keeps focus on the field. Exit Sub also skips clearing both
@@ -465,22 +465,22 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
         End Try
     End Sub
 
-    Private Sub txt_DtFinal_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_DtFinal_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DtFinal.GotFocus
         Call Procedures.ComFocus(Me, txt_DtFinal, "Data Final.", 0)
     End Sub
 
-    Private Sub txt_DtFinal_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_DtFinal_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DtFinal.LostFocus
         Call Procedures.SemFocus(Me, txt_DtFinal, 1)
     End Sub
 
-    Private Sub txt_DtFinal_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_DtFinal_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_DtFinal.KeyPress
         e.KeyChar = Convert.ToChar(Funcoes.Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
     ''' <summary>
     ''' Checks the end date. Only an invalid date format blocks leaving the field.
     ''' </summary>
-    Private Sub txt_DtFinal_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_DtFinal_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_DtFinal.Validating
         Try
             If Trim(txt_DtFinal.Text) <> "" Then
                 If Not Funcoes.Format_Data(Me.txt_DtFinal, Me.txt_DtFinal.Text) Then
@@ -510,7 +510,7 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
 
 #Region "Valores da Pesquisa"
 
-    Private Sub txt_VlInicial_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_VlInicial_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_VlInicial.GotFocus
         Try
             Call Procedures.ComFocus(Me, txt_VlInicial, "Valor Inicial de Pesquisa.", 0)
         Catch ex As Exception
@@ -518,7 +518,7 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
         End Try
     End Sub
 
-    Private Sub txt_VlInicial_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_VlInicial_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_VlInicial.LostFocus
         Try
             Call Procedures.SemFocus(Me, txt_VlInicial, 1)
         Catch ex As Exception
@@ -526,13 +526,13 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
         End Try
     End Sub
 
-    Private Sub txt_VlInicial_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_VlInicial_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_VlInicial.KeyPress
         ' NumerosD receives the text already in the active control, which is this field while the
         ' user types in it.
         e.KeyChar = Convert.ToChar(Funcoes.NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_VlInicial_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_VlInicial_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_VlInicial.Validating
         Try
             ' Leaving the initial amount always copies it into the final amount, so any final
             ' amount typed earlier is overwritten. After this the range is that single amount
@@ -546,7 +546,7 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
         End Try
     End Sub
 
-    Private Sub txt_VlFinal_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_VlFinal_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_VlFinal.GotFocus
         Try
             Call Procedures.ComFocus(Me, txt_VlFinal, "Valor Final de Pesquisa.", 0)
         Catch ex As Exception
@@ -554,7 +554,7 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
         End Try
     End Sub
 
-    Private Sub txt_VlFinal_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_VlFinal_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_VlFinal.LostFocus
         Try
             Call Procedures.SemFocus(Me, txt_VlFinal, 1)
         Catch ex As Exception
@@ -562,7 +562,7 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
         End Try
     End Sub
 
-    Private Sub txt_VlFinal_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_VlFinal_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_VlFinal.KeyPress
         e.KeyChar = Convert.ToChar(Funcoes.NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 

@@ -299,19 +299,19 @@ Partial Public Class frm_Importar_Cupom
 
 #Region "Txbox Empresa"
 
-    Private Sub txt_Empresa_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Empresa_GotFocus(sender As Object, e As EventArgs) Handles txt_Empresa.GotFocus
         ComFocus(Me, txt_Empresa, "Código da Empresa.", 1)
     End Sub
 
-    Private Sub txt_Empresa_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Empresa_LostFocus(sender As Object, e As EventArgs) Handles txt_Empresa.LostFocus
         SemFocus(Me, txt_Empresa, 1)
     End Sub
 
-    Private Sub txt_Empresa_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Empresa_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Empresa.KeyPress
         e.KeyChar = Convert.ToChar(NumerosP(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Empresa_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Empresa_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Empresa.KeyDown
         Try
             If e.KeyCode = Cd_Campo_Pesq Then btn_Empresa_Click(sender, e)
         Catch ex As Exception
@@ -375,7 +375,7 @@ Partial Public Class frm_Importar_Cupom
 
 #Region "Txbox Filial"
 
-    Private Sub txt_Filial_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Filial_GotFocus(sender As Object, e As EventArgs) Handles txt_Filial.GotFocus
         Try
             ComFocus(Me, txt_Filial, "Código da Filial.", 1)
         Catch ex As Exception
@@ -383,7 +383,7 @@ Partial Public Class frm_Importar_Cupom
         End Try
     End Sub
 
-    Private Sub txt_Filial_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Filial_LostFocus(sender As Object, e As EventArgs) Handles txt_Filial.LostFocus
         Try
             SemFocus(Me, txt_Filial, 1)
         Catch ex As Exception
@@ -391,11 +391,11 @@ Partial Public Class frm_Importar_Cupom
         End Try
     End Sub
 
-    Private Sub txt_Filial_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Filial_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Filial.KeyPress
         e.KeyChar = Convert.ToChar(NumerosP(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Filial_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Filial_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Filial.KeyDown
         Try
             If e.KeyCode = Cd_Campo_Pesq Then btn_Filial_Click(sender, e)
         Catch ex As Exception

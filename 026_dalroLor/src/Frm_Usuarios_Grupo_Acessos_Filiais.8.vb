@@ -7,7 +7,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
     ''' txt_Empresa_Permissao and txt_Filial_Permissao. It only updates existing permission rows, so
     ''' a screen with no row for this group, company and branch stays without access.
     ''' </summary>
-    Private Sub btn_Acesso_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Acesso_Click(sender As Object, e As EventArgs) Handles btn_Acesso.Click
         Try
             Dim vCont As Integer = 0
             Dim vCmd As String = ""

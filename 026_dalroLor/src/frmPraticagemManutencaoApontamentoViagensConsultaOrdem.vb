@@ -93,7 +93,7 @@ Public Class frmPraticagemManutencaoApontamentoViagensConsultaOrdem
         End If
     End Sub
 
-    Private Sub txt_Texto_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Texto_GotFocus(sender As Object, e As EventArgs) Handles txt_Texto.GotFocus
         ComFocus(Me, txt_Texto, "", 0)
         sta_Info.Text = cmb_Campos.Text
     End Sub
@@ -109,7 +109,7 @@ Public Class frmPraticagemManutencaoApontamentoViagensConsultaOrdem
         End If
     End Sub
 
-    Private Sub txt_Texto_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Texto_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Texto.KeyPress
         If cmb_Campos.SelectedIndex > 1 Then
             e.KeyChar = Letras(e.KeyChar, False)
         Else
@@ -117,7 +117,7 @@ Public Class frmPraticagemManutencaoApontamentoViagensConsultaOrdem
         End If
     End Sub
 
-    Private Sub txt_Texto_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Texto_LostFocus(sender As Object, e As EventArgs) Handles txt_Texto.LostFocus
         SemFocus(Me, txt_Texto, 1)
     End Sub
 

@@ -25,7 +25,7 @@ Partial Public Class frm_Analise_Credito
     ''' Cancelling keeps focus in the box until Format_Data accepts the date; a blank box is allowed
     ''' and clears its error icon.
     ''' </summary>
-    Private Sub txt_DtSociedade_Socio_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_DtSociedade_Socio_Validating(sender As Object, e As CancelEventArgs) Handles txt_DtSociedade_Socio.Validating
         Try
             If Trim(txt_DtSociedade_Socio.Text) <> "" Then
                 If Not Format_Data(Me.txt_DtSociedade_Socio, Me.txt_DtSociedade_Socio.Text) Then
@@ -39,7 +39,7 @@ Partial Public Class frm_Analise_Credito
             Call Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " + System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub btn_Salvar_Bem_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Salvar_Bem_Click(sender As Object, e As EventArgs) Handles btn_Salvar_Bem.Click
         Try
             ' FAZ A VALIDAÇÃO PARA QUE NÃO EXISTA NENHUM CAMPO SEM INFORMAÇÃO
 
@@ -138,7 +138,7 @@ Partial Public Class frm_Analise_Credito
             Call Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " + System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub btn_Salvar_Garantia_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Salvar_Garantia_Click(sender As Object, e As EventArgs) Handles btn_Salvar_Garantia.Click
         Try
             ' FAZ A VALIDAÇÃO PARA QUE NÃO EXISTA NENHUM CAMPO SEM INFORMAÇÃO
 
@@ -208,7 +208,7 @@ Partial Public Class frm_Analise_Credito
             Call Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " + System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub btn_Salvar_Consulta_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Salvar_Consulta_Click(sender As Object, e As EventArgs) Handles btn_Salvar_Consulta.Click
         Try
             ' FAZ A VALIDAÇÃO PARA QUE NÃO EXISTA NENHUM CAMPO SEM INFORMAÇÃO
 

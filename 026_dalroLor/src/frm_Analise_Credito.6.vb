@@ -11,7 +11,7 @@ Imports Mivorio.Empresarial.BD.Tabelas
 
 Partial Public Class frm_Analise_Credito
 
-    Private Sub btn_Salvar_Conta_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Salvar_Conta_Click(sender As Object, e As EventArgs) Handles btn_Salvar_Conta.Click
 
         Try
 
@@ -202,7 +202,7 @@ Partial Public Class frm_Analise_Credito
 
     End Sub
 
-    Private Sub btn_Salvar_Referencia_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Salvar_Referencia_Click(sender As Object, e As EventArgs) Handles btn_Salvar_Referencia.Click
 
         Try
 
@@ -297,7 +297,7 @@ Partial Public Class frm_Analise_Credito
 
     End Sub
 
-    Private Sub btn_Salva_Socio_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Salva_Socio_Click(sender As Object, e As EventArgs) Handles btn_Salva_Socio.Click
 
         Try
 
@@ -413,19 +413,19 @@ Partial Public Class frm_Analise_Credito
 
     End Sub
 
-    Private Sub txt_DtConsulta_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_DtConsulta_GotFocus(sender As Object, e As EventArgs) Handles txt_DtConsulta.GotFocus
         Procedures.ComFocus(Me, txt_DtConsulta, "Data de Consulta.", 0)
     End Sub
 
-    Private Sub txt_DtConsulta_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_DtConsulta_LostFocus(sender As Object, e As EventArgs) Handles txt_DtConsulta.LostFocus
         Procedures.SemFocus(Me, txt_DtConsulta, 1)
     End Sub
 
-    Private Sub txt_DtConsulta_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_DtConsulta_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_DtConsulta.KeyPress
         e.KeyChar = Convert.ToChar(Funcoes.Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_DtConsulta_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_DtConsulta_Validating(sender As Object, e As CancelEventArgs) Handles txt_DtConsulta.Validating
         Try
             If Trim(txt_DtConsulta.Text) <> "" Then
                 If Not Funcoes.Format_Data(txt_DtConsulta, txt_DtConsulta.Text) Then
@@ -437,11 +437,11 @@ Partial Public Class frm_Analise_Credito
         End Try
     End Sub
 
-    Private Sub txt_Nome_Socio_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Nome_Socio_GotFocus(sender As Object, e As EventArgs) Handles txt_Nome_Socio.GotFocus
         Procedures.ComFocus(Me, txt_Nome_Socio, "Nome do Sócio.", 0)
     End Sub
 
-    Private Sub txt_Nome_Socio_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Nome_Socio_LostFocus(sender As Object, e As EventArgs) Handles txt_Nome_Socio.LostFocus
         Procedures.SemFocus(Me, txt_Nome_Socio, 1)
     End Sub
 

@@ -964,7 +964,7 @@ Public Class frm_Atualiza_Tabelas
 
     End Sub
 
-    Private Sub cmb_Tabela_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmb_Tabela_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmb_Tabela.TextChanged
 
         Try
 
@@ -1006,7 +1006,7 @@ Public Class frm_Atualiza_Tabelas
 
     End Sub
 
-    Private Sub cmb_View_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmb_View_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmb_View.TextChanged
 
         Try
 

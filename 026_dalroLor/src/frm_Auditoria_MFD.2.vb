@@ -26,7 +26,7 @@ Partial Public Class frm_Auditoria_MFD
     ''' <summary>
     ''' Marks every row in the system grid for correction, whatever its current state.
     ''' </summary>
-    Private Sub btn_Todos_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Todos_Click(sender As Object, e As EventArgs) Handles btn_Todos.Click
         Try
 
             Dim Msg As String = "Aguarde... Selecionando Cupons."
@@ -52,7 +52,7 @@ Partial Public Class frm_Auditoria_MFD
     ''' <summary>
     ''' Clears the correction mark on every row in the system grid.
     ''' </summary>
-    Private Sub btn_Nenhum_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Nenhum_Click(sender As Object, e As EventArgs) Handles btn_Nenhum.Click
         Try
 
             Dim Msg As String = "Aguarde... Desmarcando Todos os Títulos."

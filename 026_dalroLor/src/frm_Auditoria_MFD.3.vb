@@ -380,7 +380,7 @@ Partial Public Class frm_Auditoria_MFD
         End Try
     End Sub
 
-    Private Sub btn_Pesquisar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Pesquisar_Click(sender As Object, e As EventArgs) Handles btn_Pesquisar.Click
         Try
             Pesquisar()
         Catch ex As Exception
@@ -388,7 +388,7 @@ Partial Public Class frm_Auditoria_MFD
         End Try
     End Sub
 
-    Private Sub btn_Sair_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Sair_Click(sender As Object, e As EventArgs) Handles btn_Sair.Click
         Try
             Me.Close()
         Catch ex As Exception

@@ -219,7 +219,7 @@ Partial Public Class frm_Auditoria_MFD
         cmd.Parameters.Append(cmd.CreateParameter("", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, Math.Max(Valor.Length, 1), Valor))
     End Sub
 
-    Private Sub dgv_Pesquisa_CellContentClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub dgv_Pesquisa_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgv_Pesquisa.CellContentClick
         ' Only a button cell showing "INSERIR" starts an insert; clicks on other cells or captions
         ' do nothing but reset the status text.
         If dgv_Pesquisa.Columns(e.ColumnIndex).Name = "btnInserir" AndAlso dgv_Pesquisa.Rows(e.RowIndex).Cells("btnInserir").Value = "INSERIR" Then
@@ -230,14 +230,14 @@ Partial Public Class frm_Auditoria_MFD
         Atualizar_Menu_Status("Pronto.")
     End Sub
 
-    Private Sub dgv_Pesquisa_Click(sender As Object, e As EventArgs)
+    Private Sub dgv_Pesquisa_Click(sender As Object, e As EventArgs) Handles dgv_Pesquisa.Click
         If dgv_Pesquisa.RowCount > 0 Then
             Pesquisar_Itens("")
         End If
 
     End Sub
 
-    Private Sub dgv_Pesquisa_SelectionChanged(sender As Object, e As EventArgs)
+    Private Sub dgv_Pesquisa_SelectionChanged(sender As Object, e As EventArgs) Handles dgv_Pesquisa.SelectionChanged
         If dgv_Pesquisa.RowCount > 0 Then
             ' With no ECF row pinned after a search, the system grid is moved to the same cupom
             ' and both item lists are compared; with a numeric pinned row, only that row's items

@@ -108,7 +108,7 @@ DeadLock:
 
 #Region " Eventos do Formulário "
 
-    Private Sub dgv_Sistema_CellContentClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub dgv_Sistema_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgv_Sistema.CellContentClick
         Try
             'Sair da Rotina se Não For uma Linha
             If e.RowIndex < 0 Then

@@ -160,11 +160,11 @@ Partial Public Class frm_ClassificacaoTributaria_IBS_CBS
     Private Sub txtDataFimVigencia_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtDataFimVigencia.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
-    Private Sub txtCSTRegular_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtCSTRegular_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtCSTRegular.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txtClassificacaoTributariaRegular_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtClassificacaoTributariaRegular_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtClassificacaoTributariaRegular.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 

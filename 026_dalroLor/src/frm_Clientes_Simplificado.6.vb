@@ -114,28 +114,28 @@ Partial Public Class frm_Clientes_Simplificado
     ''' Each toolbar button sends its configured shortcut key through SendKeys, so the action runs
     ''' in the form's key handling; the braces form SendKeys' named-key syntax.
     ''' </summary>
-    Private Sub btn_Novo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Novo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Novo.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Novo) & "}")
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
         End Try
     End Sub
-    Private Sub btn_Editar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Editar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Editar.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Editar) & "}")
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
         End Try
     End Sub
-    Private Sub btn_Excluir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Excluir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Excluir.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Excluir) & "}")
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
         End Try
     End Sub
-    Private Sub btn_Pesquisar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Pesquisar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Pesquisar.Click
         Try
             ' Records this form as the caller before the search is triggered.
             frm_Chamou = Name
@@ -144,35 +144,35 @@ Partial Public Class frm_Clientes_Simplificado
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
         End Try
     End Sub
-    Private Sub btn_Salvar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Salvar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Salvar.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Salvar) & "}")
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
         End Try
     End Sub
-    Private Sub btn_Cancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Cancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Cancelar.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Cancelar) & "}")
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
         End Try
     End Sub
-    Private Sub btn_Ajuda_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Ajuda_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Ajuda.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Ajuda) & "}")
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
         End Try
     End Sub
-    Private Sub btn_Informacao_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Informacao_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Informacao.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_InfoTab) & "}")
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
         End Try
     End Sub
-    Private Sub btn_Sair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Sair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Sair.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Sair) & "}")
         Catch ex As Exception

@@ -15,19 +15,19 @@ Partial Public Class frm_Clientes_Simplificado
     End Sub
 
 
-    Private Sub txt_Email_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Email_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Email.GotFocus
 
         ComFocus(Me, txt_Email, "Endereço de Email.", 0)
 
     End Sub
 
-    Private Sub txt_Email_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Email_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Email.LostFocus
 
         SemFocus(Me, txt_Email, 1)
 
     End Sub
 
-    Private Sub txt_Email_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Email_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Email.Validating
 
         ' A blank address only skips the clear step, so a marker set earlier stays on the field.
         ' No text is checked beyond being non-blank.
@@ -38,37 +38,37 @@ Partial Public Class frm_Clientes_Simplificado
 
     End Sub
 
-    Private Sub txt_Endereco_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Endereco_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Endereco.GotFocus
 
         ComFocus(Me, txt_Endereco, "Endereço do Cliente.", 0)
 
     End Sub
 
-    Private Sub txt_Endereco_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Endereco_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Endereco.KeyPress
 
         e.KeyChar = Letras(e.KeyChar, False)
 
     End Sub
 
-    Private Sub txt_Endereco_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Endereco_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Endereco.LostFocus
 
         SemFocus(Me, txt_Endereco, 1)
 
     End Sub
 
-    Private Sub txt_Numero_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Numero_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Numero.GotFocus
 
         ComFocus(Me, txt_Numero, "Número do Endereço do Cliente.", 0)
 
     End Sub
 
-    Private Sub txt_Numero_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Numero_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Numero.KeyPress
 
         e.KeyChar = Letras(e.KeyChar, False)
 
     End Sub
 
-    Private Sub txt_Numero_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Numero_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Numero.LostFocus
         Try
             SemFocus(Me, txt_Numero, 1)
 
@@ -79,37 +79,37 @@ Partial Public Class frm_Clientes_Simplificado
 
     End Sub
 
-    Private Sub txt_Bairro_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Bairro_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Bairro.KeyPress
 
         e.KeyChar = Letras(e.KeyChar, False)
 
     End Sub
 
-    Private Sub txt_Bairro_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Bairro_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Bairro.LostFocus
 
         SemFocus(Me, txt_Bairro, 1)
 
     End Sub
 
-    Private Sub txT_DDD_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txT_DDD_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DDD.GotFocus
 
         ComFocus(Me, txt_DDD, "Número do DDD do Telefone.", 0)
 
     End Sub
 
-    Private Sub txT_DDD_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txT_DDD_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_DDD.KeyPress
 
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
 
     End Sub
 
-    Private Sub txT_DDD_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txT_DDD_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DDD.LostFocus
 
         SemFocus(Me, txt_DDD, 1)
 
     End Sub
 
-    Private Sub txt_DDD_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_DDD_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_DDD.Validating
         Try
             ' When the text equals txt_DescCampo the check stops without touching the error
             ' marker.
@@ -130,25 +130,25 @@ Partial Public Class frm_Clientes_Simplificado
 
     End Sub
 
-    Private Sub txt_Telefone_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Telefone_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Telefone.GotFocus
 
         ComFocus(Me, txt_Telefone, "Número do Telefone de Contato.", 0)
 
     End Sub
 
-    Private Sub txt_Telefone_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Telefone_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Telefone.KeyPress
 
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
 
     End Sub
 
-    Private Sub txt_Telefone_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Telefone_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Telefone.LostFocus
 
         SemFocus(Me, txt_Telefone, 1)
 
     End Sub
 
-    Private Sub txt_Telefone_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Telefone_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Telefone.Validating
 
         Try
             ' When the text equals txt_DescCampo the check stops without touching the error
@@ -193,18 +193,18 @@ Partial Public Class frm_Clientes_Simplificado
 
     End Sub
 
-    Private Sub txt_Celular_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Celular_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Celular.GotFocus
 
         ComFocus(Me, txt_Celular, "Número do Celular p/ Contato.", 0)
 
     End Sub
-    Private Sub txt_Celular_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Celular_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Celular.KeyPress
 
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
 
     End Sub
 
-    Private Sub txt_Celular_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Celular_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Celular.LostFocus
 
         SemFocus(Me, txt_Celular, 1)
 
@@ -307,7 +307,7 @@ Partial Public Class frm_Clientes_Simplificado
         End Try
     End Function
 
-    Private Sub txt_Fantasia_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_Fantasia_Validating(sender As Object, e As CancelEventArgs) Handles txt_Fantasia.Validating
         Try
             If Trim(txt_Fantasia.Text) = "" Then
                 Provider_Erro(frm_Principal.ErrorProvider, txt_Fantasia, "Nome Fantasia é Obrigatório.", ErrorIconAlignment.MiddleLeft)
@@ -325,7 +325,7 @@ Partial Public Class frm_Clientes_Simplificado
         End Try
     End Sub
 
-    Private Sub txt_Bairro_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_Bairro_Validating(sender As Object, e As CancelEventArgs) Handles txt_Bairro.Validating
         Try
             If Trim(txt_Bairro.Text) = "" Then
                 Provider_Erro(frm_Principal.ErrorProvider, txt_Bairro, "Nome do Bairro é Obrigatório.", ErrorIconAlignment.MiddleLeft)
@@ -360,7 +360,7 @@ Partial Public Class frm_Clientes_Simplificado
 
     End Sub
 
-    Private Sub btn_Validar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Validar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Validar.Click
         Try
             ' Only one lookup window is kept. Any open one is closed before a new one is built.
             If frm_PesqInscricoes.IsDisposed = True Then

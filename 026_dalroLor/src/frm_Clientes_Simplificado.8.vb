@@ -18,7 +18,7 @@ Partial Public Class frm_Clientes_Simplificado
     Inherits System.Windows.Forms.Form
 
 #Region "Propriedades Campos"
-    Private Sub txt_Celular_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_Celular_Validating(sender As Object, e As CancelEventArgs) Handles txt_Celular.Validating
         Try
             ' A field still holding Variaveis.txt_DescCampo counts as not filled and is not
             ' validated.
@@ -54,7 +54,7 @@ Partial Public Class frm_Clientes_Simplificado
         End Try
     End Sub
 
-    Private Sub txt_Endereco_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_Endereco_Validating(sender As Object, e As CancelEventArgs) Handles txt_Endereco.Validating
         Try
             ' A blank address only shows the error icon. It does not cancel, so focus can still
             ' leave the field.
@@ -69,15 +69,15 @@ Partial Public Class frm_Clientes_Simplificado
         End Try
     End Sub
 
-    Private Sub txt_Vendedor_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Vendedor_GotFocus(sender As Object, e As EventArgs) Handles txt_Vendedor.GotFocus
         Call ComFocus(Me, txt_Vendedor, "Código do Vendedor.", 1)
     End Sub
 
-    Private Sub txt_Vendedor_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Vendedor_LostFocus(sender As Object, e As EventArgs) Handles txt_Vendedor.LostFocus
         Call SemFocus(Me, txt_Vendedor, 1)
     End Sub
 
-    Private Sub txt_Vendedor_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Vendedor_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Vendedor.KeyDown
         Try
             ' The key in Variaveis.Cd_Campo_Pesq opens the vendor search from the field.
             If e.KeyCode = Variaveis.Cd_Campo_Pesq Then Call btn_Vendedor_Click(sender, e)
@@ -86,12 +86,12 @@ Partial Public Class frm_Clientes_Simplificado
         End Try
     End Sub
 
-    Private Sub txt_Vendedor_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Vendedor_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Vendedor.KeyPress
         ' Every typed character is replaced by the result of Numeros for its code.
         e.KeyChar = ChrW(Numeros(AscW(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Vendedor_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_Vendedor_Validating(sender As Object, e As CancelEventArgs) Handles txt_Vendedor.Validating
         Try
             If txt_Vendedor.Text = Variaveis.txt_DescCampo Then Exit Sub
             ' Non-numeric text, empty included, clears the name label and error without blocking
@@ -149,7 +149,7 @@ Partial Public Class frm_Clientes_Simplificado
         End Try
     End Sub
 
-    Private Sub txt_Numero_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_Numero_Validating(sender As Object, e As CancelEventArgs) Handles txt_Numero.Validating
         Try
             ' A blank number only flags the error without cancelling. Formata_Campos runs only
             ' when a value is present.
@@ -165,26 +165,26 @@ Partial Public Class frm_Clientes_Simplificado
         End Try
     End Sub
 
-    Private Sub btn_Importar_Doc_Click(sender As Object, e As System.EventArgs)
+    Private Sub btn_Importar_Doc_Click(sender As Object, e As System.EventArgs) Handles btn_Importar_Doc.Click
         ' Does nothing unless lbl_Cod holds a number, that is, until a customer is loaded.
         If IsNumeric(lbl_Cod.Text) = False Then Exit Sub
         frm_Chamou = Me.Name
         Call Centra_Pesquisa_Sem_Maximizar(frm_Importar_Arquivos)
     End Sub
 
-    Private Sub txt_Codigo_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Codigo_GotFocus(sender As Object, e As EventArgs) Handles txt_Codigo.GotFocus
         Call ComFocus(Me, txt_Codigo, "Código para Pesquisar.")
     End Sub
 
-    Private Sub txt_Codigo_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Codigo_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Codigo.KeyPress
         e.KeyChar = ChrW(Numeros(AscW(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Codigo_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Codigo_LostFocus(sender As Object, e As EventArgs) Handles txt_Codigo.LostFocus
         Call SemFocus(Me, txt_Codigo)
     End Sub
 
-    Private Sub txt_Codigo_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_Codigo_Validating(sender As Object, e As CancelEventArgs) Handles txt_Codigo.Validating
         Try
             If txt_Codigo.Text = Variaveis.txt_DescCampo Then Exit Sub
             If IsNumeric(txt_Codigo.Text) = True Then
@@ -229,15 +229,15 @@ Partial Public Class frm_Clientes_Simplificado
         End Try
     End Sub
 
-    Private Sub txt_DDD_Celular_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_DDD_Celular_GotFocus(sender As Object, e As EventArgs) Handles txt_DDD_Celular.GotFocus
         Call ComFocus(Me, txt_DDD_Celular, "Número do DDD do Celular.")
     End Sub
 
-    Private Sub txt_DDD_Celular_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_DDD_Celular_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_DDD_Celular.KeyPress
         e.KeyChar = ChrW(Numeros(AscW(e.KeyChar)))
     End Sub
 
-    Private Sub txt_DDD_Celular_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_DDD_Celular_LostFocus(sender As Object, e As EventArgs) Handles txt_DDD_Celular.LostFocus
         Call SemFocus(Me, txt_DDD_Celular)
     End Sub
 
@@ -245,17 +245,17 @@ Partial Public Class frm_Clientes_Simplificado
 
 #Region "Propriedades Botões"
 
-    Private Sub btn_Historico_Alteracoes_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btn_Historico_Alteracoes_Click(sender As System.Object, e As System.EventArgs) Handles btn_Historico_Alteracoes.Click
         If IsNumeric(lbl_Cod.Text) = False Then Exit Sub
         frm_Nome = Me.Name
         Call Centra_Pesquisa(frm_PesqLog_Alteracoes)
     End Sub
 
-    Private Sub btn_CadastroDoCliente_Click(sender As Object, e As EventArgs)
+    Private Sub btn_CadastroDoCliente_Click(sender As Object, e As EventArgs) Handles btn_CadastroDoCliente.Click
         Call Relatorio()
     End Sub
 
-    Private Sub btn_FichaCadastral_Click(sender As Object, e As EventArgs)
+    Private Sub btn_FichaCadastral_Click(sender As Object, e As EventArgs) Handles btn_FichaCadastral.Click
         ' Exactly 14 characters of text, including any formatting, selects Relatorio_PF. Any other
         ' length, including empty, selects Relatorio_PJ.
         If Len(txt_NrCNPJ.Text) = 14 Then
@@ -269,15 +269,15 @@ Partial Public Class frm_Clientes_Simplificado
 
 #Region "Propriedades Pesquisa"
 
-    Private Sub txt_Classificacao_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Classificacao_GotFocus(sender As Object, e As EventArgs) Handles txt_Classificacao.GotFocus
         Call ComFocus(Me, txt_Classificacao, "Código da Classificação.", 1)
     End Sub
 
-    Private Sub txt_Classificacao_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Classificacao_LostFocus(sender As Object, e As EventArgs) Handles txt_Classificacao.LostFocus
         Call SemFocus(Me, txt_Classificacao, 1)
     End Sub
 
-    Private Sub txt_Classificacao_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Classificacao_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Classificacao.KeyDown
         Try
             If e.KeyCode = Variaveis.Cd_Campo_Pesq Then Call btn_Classificacao_Click(sender, e)
         Catch ex As Exception
@@ -285,11 +285,11 @@ Partial Public Class frm_Clientes_Simplificado
         End Try
     End Sub
 
-    Private Sub txt_Classificacao_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Classificacao_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Classificacao.KeyPress
         e.KeyChar = ChrW(Numeros(AscW(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Classificacao_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_Classificacao_Validating(sender As Object, e As CancelEventArgs) Handles txt_Classificacao.Validating
         Try
             If txt_Classificacao.Text = Variaveis.txt_DescCampo Then Exit Sub
             If IsNumeric(txt_Classificacao.Text) = True Then
@@ -337,15 +337,15 @@ Partial Public Class frm_Clientes_Simplificado
 
 #Region "Propriedades outros"
 
-    Private Sub txt_OBS_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_OBS_GotFocus(sender As Object, e As EventArgs) Handles txt_OBS.GotFocus
         Call ComFocus(Me, txt_OBS, "Observações Gerais.")
     End Sub
 
-    Private Sub txt_OBS_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_OBS_LostFocus(sender As Object, e As EventArgs) Handles txt_OBS.LostFocus
         Call SemFocus(Me, txt_OBS)
     End Sub
 
-    Private Sub txt_DtAniversario_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_DtAniversario_GotFocus(sender As Object, e As EventArgs) Handles txt_DtAniversario.GotFocus
         Try
             Call ComFocus(Me, txt_DtAniversario, "Data de Aniversário.")
         Catch ex As Exception
@@ -353,11 +353,11 @@ Partial Public Class frm_Clientes_Simplificado
         End Try
     End Sub
 
-    Private Sub txt_DtAniversario_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_DtAniversario_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_DtAniversario.KeyPress
         e.KeyChar = Letras(e.KeyChar, False)
     End Sub
 
-    Private Sub txt_DtAniversario_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_DtAniversario_LostFocus(sender As Object, e As EventArgs) Handles txt_DtAniversario.LostFocus
         Try
             Call SemFocus(Me, txt_DtAniversario)
         Catch ex As Exception
@@ -365,7 +365,7 @@ Partial Public Class frm_Clientes_Simplificado
         End Try
     End Sub
 
-    Private Sub txt_DtAniversario_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_DtAniversario_Validating(sender As Object, e As CancelEventArgs) Handles txt_DtAniversario.Validating
         Try
             ' An empty birthday is allowed. A non-empty value that Format_Data rejects cancels and
             ' holds focus.
@@ -383,7 +383,7 @@ Partial Public Class frm_Clientes_Simplificado
         End Try
     End Sub
 
-    Private Sub btn_Detalhamento_Comentarios_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btn_Detalhamento_Comentarios_Click(sender As System.Object, e As System.EventArgs) Handles btn_Detalhamento_Comentarios.Click
         If IsNumeric(lbl_Cod.Text) = False Then Exit Sub
         frm_Nome = Me.Name
         Call Centra_Detalhamento(frm_Clientes_Comentarios)
@@ -392,11 +392,11 @@ Partial Public Class frm_Clientes_Simplificado
 #End Region
 
 #Region "Receita Federal e SSP_RS"
-    Private Sub btn_Importar_Cadastro_Receita_Federal_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Importar_Cadastro_Receita_Federal_Click(sender As Object, e As EventArgs) Handles btn_Importar_Cadastro_Receita_Federal.Click
         ChamarFormularioConsultarCnpj(Mivorio.Empresarial.Negocios.Faturamento.Enums.EReceitaGovImportacaoCnpj.ReceitaFederal)
     End Sub
 
-    Private Sub btn_Importar_Cadastro_Sefaz_RS_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Importar_Cadastro_Sefaz_RS_Click(sender As Object, e As EventArgs) Handles btn_Importar_Cadastro_Sefaz_RS.Click
         ChamarFormularioConsultarCnpj(Mivorio.Empresarial.Negocios.Faturamento.Enums.EReceitaGovImportacaoCnpj.SefazRS)
     End Sub
 
@@ -424,15 +424,15 @@ Partial Public Class frm_Clientes_Simplificado
         End Try
     End Sub
 
-    Private Sub txt_Complemento_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Complemento_GotFocus(sender As Object, e As EventArgs) Handles txt_Complemento.GotFocus
         Call ComFocus(Me, txt_Complemento, "Complemento do Endereço.")
     End Sub
 
-    Private Sub txt_Complemento_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Complemento_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Complemento.KeyPress
         e.KeyChar = Letras(e.KeyChar, False)
     End Sub
 
-    Private Sub txt_Complemento_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Complemento_LostFocus(sender As Object, e As EventArgs) Handles txt_Complemento.LostFocus
         Call SemFocus(Me, txt_Complemento)
     End Sub
 #End Region
@@ -509,7 +509,7 @@ Partial Public Class frm_Clientes_Simplificado
         End Try
     End Sub
 
-    Private Sub txt_Endereco_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txt_Endereco_TextChanged(sender As Object, e As EventArgs) Handles txt_Endereco.TextChanged
         ValidarBotaoBuscarCep()
     End Sub
 

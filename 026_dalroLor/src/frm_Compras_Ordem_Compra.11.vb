@@ -19,7 +19,7 @@ Partial Public Class frm_Compras_Ordem_Compra
 #End Region
 
 #Region "Empresa Filial"
-    Private Sub txt_Filial_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Filial_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Filial.GotFocus
         Try
             Call ComFocus(Me, txt_Filial, "Código da Filial.", 1)
         Catch ex As Exception
@@ -27,7 +27,7 @@ Partial Public Class frm_Compras_Ordem_Compra
         End Try
     End Sub
 
-    Private Sub txt_Filial_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Filial_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Filial.LostFocus
         Try
             Call SemFocus(Me, txt_Filial, 1)
         Catch ex As Exception
@@ -35,7 +35,7 @@ Partial Public Class frm_Compras_Ordem_Compra
         End Try
     End Sub
 
-    Private Sub txt_Filial_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Filial_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Filial.KeyPress
         ' The typed character is replaced by whatever Numeros returns for its code, so key
         ' filtering for this box lives there.
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
@@ -202,7 +202,7 @@ Partial Public Class frm_Compras_Ordem_Compra
 
 #Region "Pressionado Tecla F3 Formas de Pagamento"
 
-    Private Sub txt_FrPagto_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_FrPagto_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_FrPagto.KeyDown
         Try
             ' The key code held in Cd_Campo_Pesq opens the same search as the button.
             If e.KeyCode = Cd_Campo_Pesq Then
@@ -217,7 +217,7 @@ Partial Public Class frm_Compras_Ordem_Compra
 
 #Region "Pressionado Tecla F3 Transportador"
 
-    Private Sub txt_Transportador_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Transportador_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_Transportador.KeyDown
         Try
             If e.KeyCode = Cd_Campo_Pesq Then
                 btn_Transportador_Click(sender, e)
@@ -231,7 +231,7 @@ Partial Public Class frm_Compras_Ordem_Compra
 
 #Region "Botão para Parcelas"
 
-    Private Sub btn_Detalhamento_Parcelas_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Detalhamento_Parcelas_Click(sender As Object, e As EventArgs) Handles btn_Detalhamento_Parcelas.Click
         Try
             ' Stops when Set_Registro_Bloqueado reports the record as locked.
             If Set_Registro_Bloqueado(True, 1, TbOrdemCompra, Me) Then Exit Sub
@@ -343,14 +343,14 @@ Partial Public Class frm_Compras_Ordem_Compra
 
 #Region "Observações"
 
-    Private Sub txt_OBS_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_OBS_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_OBS.GotFocus
         Try
             Call ComFocus(Me, txt_OBS, "Observações Gerais.", 0)
         Catch ex As Exception
             Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub txt_OBS_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_OBS_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_OBS.KeyDown
         Try
             If e.KeyCode = Keys.Enter Then
                 ' Stops Enter from inserting a line break in the notes. The key is used to save
@@ -383,7 +383,7 @@ Partial Public Class frm_Compras_Ordem_Compra
             Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub txt_OBS_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_OBS_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_OBS.LostFocus
         Call SemFocus(Me, txt_OBS, 1)
     End Sub
 

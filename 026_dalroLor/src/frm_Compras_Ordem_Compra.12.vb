@@ -139,7 +139,7 @@ Partial Public Class frm_Compras_Ordem_Compra
         Call SemFocus(Me, txt_Solicitante, 1)
 
     End Sub
-    Private Sub txt_Filial_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Filial_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Filial.KeyDown
 
         Try
 

@@ -324,19 +324,19 @@ Partial Public Class frm_Compras_Ordem_Compra_Itens
         End Try
     End Sub
 
-    Private Sub txt_Produto_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Produto_GotFocus(sender As Object, e As EventArgs) Handles txt_Produto.GotFocus
         Call Procedures.ComFocus(Me, txt_Produto, "Código do Produto.", 0)
     End Sub
 
-    Private Sub txt_Produto_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Produto_LostFocus(sender As Object, e As EventArgs) Handles txt_Produto.LostFocus
         Call Procedures.SemFocus(Me, txt_Produto, 1)
     End Sub
 
-    Private Sub txt_Produto_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Produto_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Produto.KeyPress
         e.KeyChar = CChar(Funcoes.Letras(e.KeyChar, True))
     End Sub
 
-    Private Sub txt_Produto_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Produto_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Produto.KeyDown
         Try
             ' The search key opens the product lookup, as if its button had been clicked.
             If e.KeyCode = Variaveis.Cd_Campo_Pesq Then

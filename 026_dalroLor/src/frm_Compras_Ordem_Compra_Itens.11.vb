@@ -242,7 +242,7 @@ Partial Public Class frm_Compras_Ordem_Compra_Itens
 
     End Sub
 
-    Private Sub btn_Novo_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btn_Novo_Click(sender As System.Object, e As System.EventArgs) Handles btn_Novo.Click
         Try
             ' Each toolbar button sends its configured key in SendKeys brace syntax. The action
             ' lives in the key handling, not in the click.
@@ -252,7 +252,7 @@ Partial Public Class frm_Compras_Ordem_Compra_Itens
         End Try
     End Sub
 
-    Private Sub btn_Editar_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btn_Editar_Click(sender As System.Object, e As System.EventArgs) Handles btn_Editar.Click
         Try
             SendKeys.Send("{" + Busca_Descricao_Tecla(Cd_Editar) + "}")
         Catch Ex As Exception
@@ -268,7 +268,7 @@ Partial Public Class frm_Compras_Ordem_Compra_Itens
         End Try
     End Sub
 
-    Private Sub btn_Imprimir_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btn_Imprimir_Click(sender As System.Object, e As System.EventArgs) Handles btn_Imprimir.Click
         Try
             SendKeys.Send("{" + Busca_Descricao_Tecla(Cd_Imprimir) + "}")
         Catch Ex As Exception
@@ -276,7 +276,7 @@ Partial Public Class frm_Compras_Ordem_Compra_Itens
         End Try
     End Sub
 
-    Private Sub btn_Salvar_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btn_Salvar_Click(sender As System.Object, e As System.EventArgs) Handles btn_Salvar.Click
         Try
             SendKeys.Send("{" + Busca_Descricao_Tecla(Cd_Salvar) + "}")
         Catch Ex As Exception
@@ -284,7 +284,7 @@ Partial Public Class frm_Compras_Ordem_Compra_Itens
         End Try
     End Sub
 
-    Private Sub btn_Cancelar_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btn_Cancelar_Click(sender As System.Object, e As System.EventArgs) Handles btn_Cancelar.Click
         Try
             SendKeys.Send("{" + Busca_Descricao_Tecla(Cd_Cancelar) + "}")
         Catch Ex As Exception
@@ -292,7 +292,7 @@ Partial Public Class frm_Compras_Ordem_Compra_Itens
         End Try
     End Sub
 
-    Private Sub btn_Ajuda_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btn_Ajuda_Click(sender As System.Object, e As System.EventArgs) Handles btn_Ajuda.Click
         Try
             SendKeys.Send("{" + Busca_Descricao_Tecla(Cd_Ajuda) + "}")
         Catch Ex As Exception
@@ -300,7 +300,7 @@ Partial Public Class frm_Compras_Ordem_Compra_Itens
         End Try
     End Sub
 
-    Private Sub btn_Informacao_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btn_Informacao_Click(sender As System.Object, e As System.EventArgs) Handles btn_Informacao.Click
         Try
             SendKeys.Send("{" + Busca_Descricao_Tecla(Cd_InfoTab) + "}")
         Catch Ex As Exception
@@ -308,7 +308,7 @@ Partial Public Class frm_Compras_Ordem_Compra_Itens
         End Try
     End Sub
 
-    Private Sub btn_Sair_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btn_Sair_Click(sender As System.Object, e As System.EventArgs) Handles btn_Sair.Click
         Try
             SendKeys.Send("{" + Busca_Descricao_Tecla(Cd_Sair) + "}")
         Catch Ex As Exception
@@ -320,17 +320,17 @@ Partial Public Class frm_Compras_Ordem_Compra_Itens
     '----Código do Item
     '================================================================================================================
 
-    Private Sub txt_VlUnitario_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlUnitario_GotFocus(sender As Object, e As EventArgs) Handles txt_VlUnitario.GotFocus
         Call ComFocus(Me, txt_VlUnitario, "Valor Unitário.", 0)
     End Sub
 
-    Private Sub txt_VlUnitario_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_VlUnitario_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_VlUnitario.KeyPress
         ' NumerosD receives the key code and the current text, and its result replaces the typed
         ' character.
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_VlUnitario_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlUnitario_LostFocus(sender As Object, e As EventArgs) Handles txt_VlUnitario.LostFocus
         Call SemFocus(Me, txt_VlUnitario, 1)
     End Sub
 
@@ -356,11 +356,11 @@ Partial Public Class frm_Compras_Ordem_Compra_Itens
         End Try
     End Sub
 
-    Private Sub txt_NrQuantidade_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_NrQuantidade_GotFocus(sender As Object, e As EventArgs) Handles txt_NrQuantidade.GotFocus
         Call ComFocus(Me, txt_NrQuantidade, "Informa a Quantidade.", 0)
     End Sub
 
-    Private Sub txt_NrQuantidade_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_NrQuantidade_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_NrQuantidade.KeyPress
         ' Without a numeric product code, every key in the quantity field is rejected.
         If IsNumeric(txt_Produto.Text) Then
         Else
@@ -376,11 +376,11 @@ Partial Public Class frm_Compras_Ordem_Compra_Itens
         End If
     End Sub
 
-    Private Sub txt_NrQuantidade_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_NrQuantidade_LostFocus(sender As Object, e As EventArgs) Handles txt_NrQuantidade.LostFocus
         Call SemFocus(Me, txt_NrQuantidade, 1)
     End Sub
 
-    Private Sub txt_NrQuantidade_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_NrQuantidade_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_NrQuantidade.Validating
         Try
             '-------------------------------------------------------------------------
             '# Validação dos Campos ##################################################
@@ -432,19 +432,19 @@ Partial Public Class frm_Compras_Ordem_Compra_Itens
 
     End Sub
 
-    Private Sub txt_AliquotaICMS_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_AliquotaICMS_GotFocus(sender As Object, e As EventArgs) Handles txt_AliquotaICMS.GotFocus
         Call ComFocus(Me, txt_AliquotaICMS, "Aliquota de ICMS.", 0)
     End Sub
 
-    Private Sub txt_AliquotaICMS_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_AliquotaICMS_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_AliquotaICMS.KeyPress
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_AliquotaICMS_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_AliquotaICMS_LostFocus(sender As Object, e As EventArgs) Handles txt_AliquotaICMS.LostFocus
         Call SemFocus(Me, txt_AliquotaICMS, 1)
     End Sub
 
-    Private Sub txt_AliquotaICMS_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_AliquotaICMS_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_AliquotaICMS.Validating
         Try
             '-------------------------------------------------------------------------
             '# Validação dos Campos ##################################################
@@ -458,19 +458,19 @@ Partial Public Class frm_Compras_Ordem_Compra_Itens
         End Try
     End Sub
 
-    Private Sub txt_AliquotaIPI_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_AliquotaIPI_GotFocus(sender As Object, e As EventArgs) Handles txt_AliquotaIPI.GotFocus
         Call ComFocus(Me, txt_AliquotaIPI, "Aliquota de IPI.", 0)
     End Sub
 
-    Private Sub txt_AliquotaIPI_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_AliquotaIPI_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_AliquotaIPI.KeyPress
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_AliquotaIPI_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_AliquotaIPI_LostFocus(sender As Object, e As EventArgs) Handles txt_AliquotaIPI.LostFocus
         Call SemFocus(Me, txt_AliquotaIPI, 1)
     End Sub
 
-    Private Sub txt_AliquotaIPI_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_AliquotaIPI_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_AliquotaIPI.Validating
         Try
             '-------------------------------------------------------------------------
             '# Validação dos Campos ##################################################

@@ -373,7 +373,7 @@ Public Class frm_Consulta_Documentos_Fiscais
         End Try
     End Sub
 
-    Private Sub dgv_Pesquisa_CellFormatting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs)
+    Private Sub dgv_Pesquisa_CellFormatting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles dgv_Pesquisa.CellFormatting
         Try
 
             If dgv_Pesquisa.Columns(e.ColumnIndex).Name = "CD_STATUS" AndAlso e.Value IsNot Nothing Then

@@ -89,7 +89,7 @@ Partial Public Class frm_Consulta_Estoque_Lotes
         End Try
     End Sub
 
-    Private Sub btn_Pesquisar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Pesquisar_Click(sender As Object, e As EventArgs) Handles btn_Pesquisar.Click
         Try
 
             ' The click sends the configured shortcut key, so the button and the keyboard follow
@@ -100,7 +100,7 @@ Partial Public Class frm_Consulta_Estoque_Lotes
         End Try
     End Sub
 
-    Private Sub btn_Sair_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Sair_Click(sender As Object, e As EventArgs) Handles btn_Sair.Click
         Try
 
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Sair) & "}")
@@ -109,7 +109,7 @@ Partial Public Class frm_Consulta_Estoque_Lotes
         End Try
     End Sub
 
-    Private Sub btn_Limpar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Limpar_Click(sender As Object, e As EventArgs) Handles btn_Limpar.Click
         Try
             Type_Cast(Me)
         Catch ex As Exception
@@ -118,17 +118,17 @@ Partial Public Class frm_Consulta_Estoque_Lotes
     End Sub
 
 
-    Private Sub dgv_Estoque_DoubleClick(sender As Object, e As EventArgs)
+    Private Sub dgv_Estoque_DoubleClick(sender As Object, e As EventArgs) Handles dgv_Estoque.DoubleClick
         Selecionar()
     End Sub
 
-    Private Sub cmb_Sem_Estoque_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cmb_Sem_Estoque_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmb_Sem_Estoque.SelectedIndexChanged
         ' Focus is moved only when the product box is enabled. It is disabled when the screen is
         ' opened from warehouse transfers.
         If txt_Produto.Enabled Then txt_Produto.Focus()
     End Sub
 
-    Private Sub btn_Estoque_Fracionado_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Estoque_Fracionado_Click(sender As Object, e As EventArgs) Handles btn_Estoque_Fracionado.Click
 
         Try
             If IsNumeric(txt_Produto.Text) Then
@@ -164,19 +164,19 @@ Partial Public Class frm_Consulta_Estoque_Lotes
 
 #Region "Filial"
 
-    Private Sub txt_Filial_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Filial_GotFocus(sender As Object, e As EventArgs) Handles txt_Filial.GotFocus
         ComFocus(Me, txt_Filial, "Código da Filial.", 1)
     End Sub
 
-    Private Sub txt_Filial_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Filial_LostFocus(sender As Object, e As EventArgs) Handles txt_Filial.LostFocus
         SemFocus(Me, txt_Filial, 1)
     End Sub
 
-    Private Sub txt_Filial_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Filial_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Filial.KeyPress
         e.KeyChar = Convert.ToChar(NumerosP(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Filial_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Filial_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Filial.KeyDown
         Try
             If e.KeyCode = Cd_Campo_Pesq Then
                 btn_Filial_Click(sender, e)
@@ -186,7 +186,7 @@ Partial Public Class frm_Consulta_Estoque_Lotes
         End Try
     End Sub
 
-    Private Sub txt_Filial_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_Filial_Validating(sender As Object, e As CancelEventArgs) Handles txt_Filial.Validating
         Try
             If txt_Filial.Text = txt_DescCampo Then Exit Sub
 
@@ -255,19 +255,19 @@ Partial Public Class frm_Consulta_Estoque_Lotes
 
 #Region "Empresa"
 
-    Private Sub txt_Empresa_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Empresa_GotFocus(sender As Object, e As EventArgs) Handles txt_Empresa.GotFocus
         ComFocus(Me, txt_Empresa, "Código da Empresa.", 1)
     End Sub
 
-    Private Sub txt_Empresa_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Empresa_LostFocus(sender As Object, e As EventArgs) Handles txt_Empresa.LostFocus
         SemFocus(Me, txt_Empresa, 1)
     End Sub
 
-    Private Sub txt_Empresa_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Empresa_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Empresa.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Empresa_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Empresa_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Empresa.KeyDown
         Try
             If e.KeyCode = Cd_Campo_Pesq Then
                 btn_Empresa_Click(sender, e)
@@ -277,7 +277,7 @@ Partial Public Class frm_Consulta_Estoque_Lotes
         End Try
     End Sub
 
-    Private Sub txt_Empresa_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_Empresa_Validating(sender As Object, e As CancelEventArgs) Handles txt_Empresa.Validating
         Try
             If txt_Empresa.Text = txt_DescCampo Then Exit Sub
 
@@ -335,15 +335,15 @@ Partial Public Class frm_Consulta_Estoque_Lotes
 
 #Region "Produto"
 
-    Private Sub txt_Produto_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Produto_GotFocus(sender As Object, e As EventArgs) Handles txt_Produto.GotFocus
         ComFocus(Me, txt_Produto, "Código do Produto.", 0)
     End Sub
 
-    Private Sub txt_Produto_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Produto_LostFocus(sender As Object, e As EventArgs) Handles txt_Produto.LostFocus
         SemFocus(Me, txt_Produto, 1)
     End Sub
 
-    Private Sub txt_Produto_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Produto_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Produto.KeyDown
         Try
             If e.KeyCode = Cd_Campo_Pesq Then
                 btn_Produto_Click(sender, e)
@@ -353,11 +353,11 @@ Partial Public Class frm_Consulta_Estoque_Lotes
         End Try
     End Sub
 
-    Private Sub txt_Produto_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Produto_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Produto.KeyPress
         e.KeyChar = Letras(e.KeyChar, False)
     End Sub
 
-    Private Sub txt_Produto_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_Produto_Validating(sender As Object, e As CancelEventArgs) Handles txt_Produto.Validating
         Try
             ' Text equal to txt_DescCampo is taken as already resolved, so no query runs, the
             ' description stays as it is and stock is not reloaded.

@@ -91,7 +91,7 @@ Partial Public Class frm_Consulta_Estoque_Lotes
     ''' <summary>
     ''' More than one selected row goes to Multi_Selecao; zero or one row goes to Selecionar.
     ''' </summary>
-    Private Sub btn_MultiSelecao_Click(sender As Object, e As EventArgs)
+    Private Sub btn_MultiSelecao_Click(sender As Object, e As EventArgs) Handles btn_MultiSelecao.Click
         Try
             If dgv_Estoque.SelectedRows.Count > 1 Then
                 Multi_Selecao()

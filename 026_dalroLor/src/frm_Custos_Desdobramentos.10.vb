@@ -9,21 +9,21 @@ Imports System.ComponentModel
 Partial Public Class frm_Custos_Desdobramentos
     Inherits System.Windows.Forms.Form
 
-    Private Sub txt_DtLancamento_GotFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub txt_DtLancamento_GotFocus(sender As System.Object, e As System.EventArgs) Handles txt_DtLancamento.GotFocus
         Call ComFocus(Me, txt_DtLancamento, "Data de Lançamento.", 0)
     End Sub
 
-    Private Sub txt_DtLancamento_LostFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub txt_DtLancamento_LostFocus(sender As System.Object, e As System.EventArgs) Handles txt_DtLancamento.LostFocus
         Call SemFocus(Me, txt_DtLancamento, 1)
     End Sub
 
-    Private Sub txt_DtLancamento_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_DtLancamento_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_DtLancamento.KeyPress
         ' Each typed character is replaced by whatever Numeros returns for its code, so Numeros
         ' alone decides what reaches the box.
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_DtLancamento_Validating(sender As System.Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_DtLancamento_Validating(sender As System.Object, e As System.ComponentModel.CancelEventArgs) Handles txt_DtLancamento.Validating
         Try
             If Trim(txt_DtLancamento.Text) <> "" Then
                 If Format_Data(txt_DtLancamento, txt_DtLancamento.Text) = False Then
@@ -40,19 +40,19 @@ Partial Public Class frm_Custos_Desdobramentos
         End Try
     End Sub
 
-    Private Sub txt_DtCompetencia_GotFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub txt_DtCompetencia_GotFocus(sender As System.Object, e As System.EventArgs) Handles txt_DtCompetencia.GotFocus
         Call ComFocus(Me, txt_DtCompetencia, "Mês/Ano de Competência.", 0)
     End Sub
 
-    Private Sub txt_DtCompetencia_LostFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub txt_DtCompetencia_LostFocus(sender As System.Object, e As System.EventArgs) Handles txt_DtCompetencia.LostFocus
         Call SemFocus(Me, txt_DtCompetencia, 1)
     End Sub
 
-    Private Sub txt_DtCompetencia_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_DtCompetencia_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_DtCompetencia.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_DtCompetencia_Validating(sender As System.Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_DtCompetencia_Validating(sender As System.Object, e As System.ComponentModel.CancelEventArgs) Handles txt_DtCompetencia.Validating
         Try
             If Trim(txt_DtCompetencia.Text) <> "" Then
                 If Format_Data(txt_DtCompetencia, txt_DtCompetencia.Text) = False Then

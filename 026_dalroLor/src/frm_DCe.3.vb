@@ -74,7 +74,7 @@ Partial Public Class frm_DCe
         End Try
     End Sub
 
-    Private Sub btnDCeVizualizarXml_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnDCeVizualizarXml_Click(sender As System.Object, e As System.EventArgs) Handles btnDCeVizualizarXml.Click
         Try
 
             If String.IsNullOrWhiteSpace(txtChaveDce.Text) Then

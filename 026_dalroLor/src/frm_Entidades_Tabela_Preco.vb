@@ -631,7 +631,7 @@ Public Class frm_Entidades_Tabela_Preco
         End Try
     End Sub
 
-    Private Sub frm_Entidades_Tabela_Preco_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown 'Trata o evento quando uma tecla Fun qualquer for pressionada. A tecla deve ser programada no frm_ConfiguraAtalhos e chamada pela variavel publica KeyCodes()
+    Private Sub frm_Entidades_Tabela_Preco_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown 'Trata o evento quando uma tecla Fun qualquer for pressionada. A tecla deve ser programada no frm_ConfiguraAtalhos e chamada pela variavel publica KeyCodes() Handles MyBase.KeyDown
 
         Try
             If e.KeyCode = Cd_Novo And e.Shift = 0 Then

@@ -39,7 +39,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
 
 #Region "Botoes e Campos de CPF/CNPJ"
 
-  Private Sub btn_Sair_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+  Private Sub btn_Sair_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Sair.Click
     Try
       SendKeys.Send("{" & Funcoes.Busca_Descricao_Tecla(Cd_Sair) & "}")
 
@@ -255,19 +255,19 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
     End Try
   End Sub
 
-  Private Sub txt_Filial_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+  Private Sub txt_Filial_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Filial.GotFocus
     ComFocus(Me, txt_Filial, "Código da Filial.", 1)
   End Sub
 
-  Private Sub txt_Filial_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+  Private Sub txt_Filial_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Filial.LostFocus
     SemFocus(Me, txt_Filial, 1)
   End Sub
 
-  Private Sub txt_Filial_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+  Private Sub txt_Filial_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Filial.KeyPress
     e.KeyChar = Convert.ToChar(Funcoes.NumerosP(Convert.ToInt32(e.KeyChar)))
   End Sub
 
-  Private Sub txt_Filial_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+  Private Sub txt_Filial_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_Filial.KeyDown
     Try
       If e.KeyCode = Cd_Campo_Pesq Then
         btn_Filial_Click(sender, e)
@@ -278,7 +278,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
     End Try
   End Sub
 
-  Private Sub txt_Filial_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+  Private Sub txt_Filial_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Filial.Validating
     Try
       If txt_Filial.Text = txt_DescCampo Then Exit Sub
 
@@ -316,19 +316,19 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
     End Try
   End Sub
 
-  Private Sub txt_Entidade_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+  Private Sub txt_Entidade_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Entidade.GotFocus
     ComFocus(Me, txt_Entidade, "Código da Entidade.", 1)
   End Sub
 
-  Private Sub txt_Entidade_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+  Private Sub txt_Entidade_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Entidade.LostFocus
     SemFocus(Me, txt_Entidade, 1)
   End Sub
 
-  Private Sub txt_Entidade_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+  Private Sub txt_Entidade_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Entidade.KeyPress
     e.KeyChar = CChar(Funcoes.Letras(e.KeyChar, False))
   End Sub
 
-  Private Sub txt_Entidade_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+  Private Sub txt_Entidade_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_Entidade.KeyDown
     Try
       If e.KeyCode = Cd_Campo_Pesq Then
         btn_Entidade_Click(sender, e)
@@ -339,7 +339,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
     End Try
   End Sub
 
-  Private Sub txt_Entidade_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+  Private Sub txt_Entidade_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Entidade.Validating
     Try
       If txt_Entidade.Text = txt_DescCampo Then Exit Sub
 
@@ -399,19 +399,19 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
 #Region "Datas"
 
   '------------------------| DATA INICIAL |------------------------
-  Private Sub txt_DtInicial_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+  Private Sub txt_DtInicial_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DtInicial.GotFocus
     ComFocus(Me, txt_DtInicial, "Data Inicial.", 0)
   End Sub
 
-  Private Sub txt_DtInicial_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+  Private Sub txt_DtInicial_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DtInicial.LostFocus
     SemFocus(Me, txt_DtInicial, 1)
   End Sub
 
-  Private Sub txt_DtInicial_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+  Private Sub txt_DtInicial_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_DtInicial.KeyPress
     e.KeyChar = Convert.ToChar(Funcoes.Numeros(Convert.ToInt32(e.KeyChar)))
   End Sub
 
-  Private Sub txt_DtInicial_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+  Private Sub txt_DtInicial_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_DtInicial.Validating
     Try
       If Trim(txt_DtInicial.Text) <> "" Then
         If Funcoes.Format_Data(txt_DtInicial, txt_DtInicial.Text) = False Then
@@ -438,15 +438,15 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
   End Sub
 
   '------------------------| DATA FINAL |------------------------
-  Private Sub txt_DtFinal_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+  Private Sub txt_DtFinal_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DtFinal.GotFocus
     ComFocus(Me, txt_DtFinal, "Data Final.", 0)
   End Sub
 
-  Private Sub txt_DtFinal_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+  Private Sub txt_DtFinal_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DtFinal.LostFocus
     SemFocus(Me, txt_DtFinal, 1)
   End Sub
 
-  Private Sub txt_DtFinal_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+  Private Sub txt_DtFinal_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_DtFinal.KeyPress
     e.KeyChar = Convert.ToChar(Funcoes.Numeros(Convert.ToInt32(e.KeyChar)))
   End Sub
 

@@ -272,17 +272,17 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
 
 #Region "Valores Inicial e Final validações"
 
-    Private Sub txt_VlInicial_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_VlInicial_GotFocus(sender As Object, e As System.EventArgs) Handles txt_VlInicial.GotFocus
         Call ComFocus(Me, txt_VlInicial, "Valor Inicial de Pesquisa.", 0)
 
     End Sub
 
-    Private Sub txt_VlInicial_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_VlInicial_LostFocus(sender As Object, e As System.EventArgs) Handles txt_VlInicial.LostFocus
         Call SemFocus(Me, txt_VlInicial, 1)
 
     End Sub
 
-    Private Sub txt_VlInicial_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_VlInicial_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_VlInicial.KeyPress
         ' NumerosD receives the text of the active control, which is this box while it has focus.
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
 
@@ -292,7 +292,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
     ''' Any edit of the start value overwrites the end value, even one typed earlier. An exact
     ''' amount therefore needs only the start, and a wider range needs the end entered afterwards.
     ''' </summary>
-    Private Sub txt_VlInicial_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_VlInicial_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_VlInicial.Validating
         Try
             txt_VlFinal.Text = txt_VlInicial.Text
             Call Formata_Campos()
@@ -307,17 +307,17 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
 
     End Sub
 
-    Private Sub txt_VlFinal_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_VlFinal_GotFocus(sender As Object, e As System.EventArgs) Handles txt_VlFinal.GotFocus
         Call ComFocus(Me, txt_VlFinal, "Valor Final de Pesquisa.", 0)
 
     End Sub
 
-    Private Sub txt_VlFinal_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_VlFinal_LostFocus(sender As Object, e As System.EventArgs) Handles txt_VlFinal.LostFocus
         Call SemFocus(Me, txt_VlFinal, 1)
 
     End Sub
 
-    Private Sub txt_VlFinal_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_VlFinal_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_VlFinal.KeyPress
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
 
     End Sub
@@ -326,7 +326,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
     ''' CDbl throws on text it cannot convert, such as a blank box. Catch then reports it through
     ''' Trata_Erros instead of showing an error icon.
     ''' </summary>
-    Private Sub txt_VlFinal_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_VlFinal_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_VlFinal.Validating
         Try
             Call Formata_Campos()
 
@@ -352,17 +352,17 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
 
 #Region "Documentos Inicial e Final validações"
 
-    Private Sub txt_NrDocumento_Inicial_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_NrDocumento_Inicial_GotFocus(sender As Object, e As System.EventArgs) Handles txt_NrDocumento_Inicial.GotFocus
         Call ComFocus(Me, txt_NrDocumento_Inicial, "Número do Documento Inicial.", 0)
 
     End Sub
 
-    Private Sub txt_NrDocumento_Inicial_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_NrDocumento_Inicial_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_NrDocumento_Inicial.KeyPress
         e.KeyChar = Convert.ToChar(NumerosP(Convert.ToInt32(e.KeyChar)))
 
     End Sub
 
-    Private Sub txt_NrDocumento_Inicial_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_NrDocumento_Inicial_LostFocus(sender As Object, e As System.EventArgs) Handles txt_NrDocumento_Inicial.LostFocus
         Call SemFocus(Me, txt_NrDocumento_Inicial, 1)
 
     End Sub
@@ -371,7 +371,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
     ''' The start number always overwrites the end, giving a single-document search until the end is
     ''' edited.
     ''' </summary>
-    Private Sub txt_NrDocumento_Inicial_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_NrDocumento_Inicial_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_NrDocumento_Inicial.Validating
         Try
             txt_NrDocumento_Final.Text = txt_NrDocumento_Inicial.Text
 
@@ -385,22 +385,22 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
 
     End Sub
 
-    Private Sub txt_NrDocumento_Final_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_NrDocumento_Final_GotFocus(sender As Object, e As System.EventArgs) Handles txt_NrDocumento_Final.GotFocus
         Call ComFocus(Me, txt_NrDocumento_Final, "Número do Documento Final.", 0)
 
     End Sub
 
-    Private Sub txt_NrDocumento_Final_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_NrDocumento_Final_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_NrDocumento_Final.KeyPress
         e.KeyChar = Convert.ToChar(NumerosP(Convert.ToInt32(e.KeyChar)))
 
     End Sub
 
-    Private Sub txt_NrDocumento_Final_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_NrDocumento_Final_LostFocus(sender As Object, e As System.EventArgs) Handles txt_NrDocumento_Final.LostFocus
         Call SemFocus(Me, txt_NrDocumento_Final, 1)
 
     End Sub
 
-    Private Sub txt_NrDocumento_Final_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_NrDocumento_Final_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_NrDocumento_Final.Validating
         Try
             ' Only a blank end is filled. Document numbers are never checked for order.
             If Trim(txt_NrDocumento_Final.Text) = "" Then

@@ -312,7 +312,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
         End Try
     End Sub
 
-    Private Sub btn_Baixa_Coletiva_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Baixa_Coletiva_Click(sender As Object, e As EventArgs) Handles btn_Baixa_Coletiva.Click
         Baixar_Multiplos_Titulos(False)
     End Sub
 

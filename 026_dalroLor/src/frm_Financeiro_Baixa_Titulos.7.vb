@@ -429,7 +429,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
 
     End Sub
 
-    Private Sub btn_Gerar_Cheques_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Gerar_Cheques_Click(sender As Object, e As EventArgs) Handles btn_Gerar_Cheques.Click
         Gerar_Cheque()
     End Sub
 

@@ -287,7 +287,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
         frm_Nome = Me.Name & "_Incluir_Pefin"
         Call Baixar_Multiplos_Titulos(True)
     End Sub
-    Private Sub btn_Limpar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Limpar_Click(sender As Object, e As EventArgs) Handles btn_Limpar.Click
         Try
             Call Type_Cast(Me)
             ' Interest and fine rates go back to the defaults before Formata_Campos formats them.

@@ -117,20 +117,20 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa
         End Try
     End Sub
 
-    Private Sub txt_VlVariacao_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlVariacao_GotFocus(sender As Object, e As EventArgs) Handles txt_VlVariacao.GotFocus
         Call ComFocus(Me, txt_VlVariacao, "Valor da Variação.", 0)
     End Sub
 
-    Private Sub txt_VlVariacao_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_VlVariacao_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_VlVariacao.KeyPress
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_VlVariacao_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlVariacao_LostFocus(sender As Object, e As EventArgs) Handles txt_VlVariacao.LostFocus
         Call SemFocus(Me, txt_VlVariacao, 1)
 
     End Sub
 
-    Private Sub txt_VlVariacao_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_VlVariacao_Validating(sender As Object, e As CancelEventArgs) Handles txt_VlVariacao.Validating
         Try
             If txt_VlVariacao.Text = Variaveis.txt_DescCampo Then Exit Sub
 
@@ -142,20 +142,20 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa
         End Try
     End Sub
 
-    Private Sub txt_VlDesconto_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlDesconto_GotFocus(sender As Object, e As EventArgs) Handles txt_VlDesconto.GotFocus
         Call ComFocus(Me, txt_VlDesconto, "Valor do Desconto.", 0)
     End Sub
 
-    Private Sub txt_VlDesconto_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_VlDesconto_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_VlDesconto.KeyPress
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_VlDesconto_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlDesconto_LostFocus(sender As Object, e As EventArgs) Handles txt_VlDesconto.LostFocus
         Call SemFocus(Me, txt_VlDesconto, 1)
 
     End Sub
 
-    Private Sub txt_VlDesconto_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_VlDesconto_Validating(sender As Object, e As CancelEventArgs) Handles txt_VlDesconto.Validating
         Try
             ' No recalculation happens while the text equals Variaveis.txt_DescCampo.
             If txt_VlDesconto.Text = Variaveis.txt_DescCampo Then Exit Sub
@@ -173,16 +173,16 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa
         End Try
     End Sub
 
-    Private Sub txt_DtRecebimento_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_DtRecebimento_GotFocus(sender As Object, e As EventArgs) Handles txt_DtRecebimento.GotFocus
         Call ComFocus(Me, txt_DtRecebimento, "Data de Recebimento.", 0)
     End Sub
 
-    Private Sub txt_DtRecebimento_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_DtRecebimento_LostFocus(sender As Object, e As EventArgs) Handles txt_DtRecebimento.LostFocus
         Call SemFocus(Me, txt_DtRecebimento, 1)
 
     End Sub
 
-    Private Sub txt_DtRecebimento_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_DtRecebimento_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_DtRecebimento.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
 
     End Sub

@@ -101,7 +101,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
     End Sub
 #End Region
 
-    Private Sub txt_Empresa_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txt_Empresa_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_Empresa.GotFocus
         Try
             ComFocus(Me, txt_Empresa, "Código da Empresa.", 1)
         Catch ex As Exception
@@ -111,7 +111,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
         End Try
     End Sub
 
-    Private Sub txt_Empresa_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txt_Empresa_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_Empresa.LostFocus
         Try
             SemFocus(Me, txt_Empresa, 1)
         Catch ex As Exception
@@ -121,13 +121,13 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
         End Try
     End Sub
 
-    Private Sub txt_Empresa_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Empresa_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Empresa.KeyPress
         ' The typed character is replaced by whatever NumerosP returns for its code, so the filter
         ' decides what reaches the box.
         e.KeyChar = Convert.ToChar(NumerosP(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Empresa_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Empresa_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_Empresa.KeyDown
         Try
             If e.KeyCode = Cd_Campo_Pesq Then
                 ' The key arguments are passed on as plain EventArgs; the click handler does not
@@ -141,7 +141,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
         End Try
     End Sub
 
-    Private Sub txt_Empresa_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Empresa_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Empresa.Validating
         Try
             ' When the box holds txt_DescCampo, validation is skipped and the label and error icon
             ' are left unchanged.
@@ -208,7 +208,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
         End Try
     End Sub
 
-    Private Sub txt_Filial_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txt_Filial_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_Filial.GotFocus
         Try
             ComFocus(Me, txt_Filial, "Código da Filial.", 1)
         Catch ex As Exception
@@ -218,7 +218,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
         End Try
     End Sub
 
-    Private Sub txt_Filial_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txt_Filial_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_Filial.LostFocus
         Try
             SemFocus(Me, txt_Filial, 1)
         Catch ex As Exception
@@ -228,11 +228,11 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
         End Try
     End Sub
 
-    Private Sub txt_Filial_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Filial_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Filial.KeyPress
         e.KeyChar = Convert.ToChar(NumerosP(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Filial_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Filial_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_Filial.KeyDown
         Try
             If e.KeyCode = Cd_Campo_Pesq Then
                 Me.btn_Filial_Click(sender, e)
@@ -244,7 +244,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
         End Try
     End Sub
 
-    Private Sub txt_Filial_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Filial_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Filial.Validating
         Try
             ' Same skip rule as the company box: text equal to txt_DescCampo is not looked up.
             If txt_Filial.Text = txt_DescCampo Then
@@ -300,7 +300,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
         End Try
     End Sub
 
-    Private Sub txt_Entidade_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txt_Entidade_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_Entidade.GotFocus
         Try
             ComFocus(Me, txt_Entidade, "Código da Entidade.", 1)
         Catch ex As Exception
@@ -310,7 +310,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
         End Try
     End Sub
 
-    Private Sub txt_Entidade_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txt_Entidade_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_Entidade.LostFocus
         Try
             SemFocus(Me, txt_Entidade, 1)
         Catch ex As Exception
@@ -320,11 +320,11 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
         End Try
     End Sub
 
-    Private Sub txt_Entidade_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Entidade_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Entidade.KeyPress
         e.KeyChar = Convert.ToChar(NumerosP(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Entidade_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Entidade_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_Entidade.KeyDown
         Try
             If e.KeyCode = Cd_Campo_Pesq Then
                 Me.btn_Entidade_Click(sender, e)
@@ -336,7 +336,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
         End Try
     End Sub
 
-    Private Sub txt_Entidade_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Entidade_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Entidade.Validating
         Try
             ' Same skip rule as the company box: text equal to txt_DescCampo is not looked up.
             If txt_Entidade.Text = txt_DescCampo Then
@@ -392,20 +392,20 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
         End Try
     End Sub
 
-    Private Sub txt_DtInicial_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_DtInicial_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DtInicial.GotFocus
         ComFocus(Me, txt_DtInicial, "Data Inicial.", 0)
     End Sub
 
-    Private Sub txt_DtInicial_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_DtInicial_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DtInicial.LostFocus
         SemFocus(Me, txt_DtInicial, 1)
     End Sub
 
-    Private Sub txt_DtInicial_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_DtInicial_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_DtInicial.KeyPress
         ' The date boxes use Numeros, not the NumerosP used by the code boxes.
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_DtInicial_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_DtInicial_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_DtInicial.Validating
         Try
             If Trim(txt_DtInicial.Text) <> "" Then
                 If Not Format_Data(txt_DtInicial, txt_DtInicial.Text) Then
@@ -432,19 +432,19 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
         End Try
     End Sub
 
-    Private Sub txt_DtFinal_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_DtFinal_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DtFinal.GotFocus
         ComFocus(Me, txt_DtFinal, "Data Final.", 0)
     End Sub
 
-    Private Sub txt_DtFinal_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_DtFinal_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DtFinal.LostFocus
         SemFocus(Me, txt_DtFinal, 1)
     End Sub
 
-    Private Sub txt_DtFinal_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_DtFinal_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_DtFinal.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_DtFinal_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_DtFinal_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_DtFinal.Validating
         Try
             If Trim(txt_DtFinal.Text) <> "" Then
                 If Not Format_Data(txt_DtFinal, txt_DtFinal.Text) Then
@@ -472,7 +472,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
         End Try
     End Sub
 
-    Private Sub txt_VlInicial_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txt_VlInicial_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_VlInicial.GotFocus
         Try
             ComFocus(Me, txt_VlInicial, "Valor Inicial de Pesquisa.", 0)
         Catch ex As Exception
@@ -482,7 +482,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
         End Try
     End Sub
 
-    Private Sub txt_VlInicial_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txt_VlInicial_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_VlInicial.LostFocus
         Try
             SemFocus(Me, txt_VlInicial, 1)
         Catch ex As Exception
@@ -492,13 +492,13 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
         End Try
     End Sub
 
-    Private Sub txt_VlInicial_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_VlInicial_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_VlInicial.KeyPress
         ' NumerosD also gets the text of the form's active control, so its result can depend on
         ' what is already typed there.
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_VlInicial_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_VlInicial_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_VlInicial.Validating
         Try
             ' The final value is overwritten on every validation of the initial value. For
             ' example, typing 150 here gives a range of 150 to 150 until the final value is
@@ -516,7 +516,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
         End Try
     End Sub
 
-    Private Sub txt_VlFinal_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txt_VlFinal_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_VlFinal.GotFocus
         Try
             ComFocus(Me, txt_VlFinal, "Valor Final de Pesquisa.", 0)
         Catch ex As Exception
@@ -526,7 +526,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
         End Try
     End Sub
 
-    Private Sub txt_VlFinal_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txt_VlFinal_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_VlFinal.LostFocus
         Try
             SemFocus(Me, txt_VlFinal, 1)
         Catch ex As Exception
@@ -536,7 +536,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
         End Try
     End Sub
 
-    Private Sub txt_VlFinal_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_VlFinal_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_VlFinal.KeyPress
         ' Same filter as the initial value. The text passed is the active control's, not sender's.
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub

@@ -14,7 +14,7 @@ Imports nMivorio.Tools
 Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
     Inherits System.Windows.Forms.Form
 
-    Private Sub txt_VlFinal_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_VlFinal_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_VlFinal.Validating
         Try
 
             ' Fields are formatted first so CDbl reads the formatted values.
@@ -35,16 +35,16 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub txt_NrDocumento_Inicial_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_NrDocumento_Inicial_GotFocus(sender As Object, e As System.EventArgs) Handles txt_NrDocumento_Inicial.GotFocus
         Call ComFocus(Me, txt_NrDocumento_Inicial, "Número do Documento Inicial.", 0)
     End Sub
-    Private Sub txt_NrDocumento_Inicial_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_NrDocumento_Inicial_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_NrDocumento_Inicial.KeyPress
         e.KeyChar = Convert.ToChar(NumerosP(Convert.ToInt32(e.KeyChar)))
     End Sub
-    Private Sub txt_NrDocumento_Inicial_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_NrDocumento_Inicial_LostFocus(sender As Object, e As System.EventArgs) Handles txt_NrDocumento_Inicial.LostFocus
         Call SemFocus(Me, txt_NrDocumento_Inicial, 1)
     End Sub
-    Private Sub txt_NrDocumento_Final_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_NrDocumento_Final_GotFocus(sender As Object, e As System.EventArgs) Handles txt_NrDocumento_Final.GotFocus
         Try
 
             Call ComFocus(Me, txt_NrDocumento_Final, "Número do Documento Final.", 0)
@@ -53,10 +53,10 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub txt_NrDocumento_Final_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_NrDocumento_Final_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_NrDocumento_Final.KeyPress
         e.KeyChar = Convert.ToChar(NumerosP(Convert.ToInt32(e.KeyChar)))
     End Sub
-    Private Sub txt_NrDocumento_Final_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_NrDocumento_Final_LostFocus(sender As Object, e As System.EventArgs) Handles txt_NrDocumento_Final.LostFocus
         Try
 
             Call SemFocus(Me, txt_NrDocumento_Final, 1)
@@ -86,7 +86,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub btn_Sair_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Sair_Click(sender As Object, e As EventArgs) Handles btn_Sair.Click
         Try
 
             ' Exits through the same key path as the keyboard shortcut.
@@ -96,7 +96,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub btn_Limpar_Click(sender As Object, e As System.EventArgs)
+    Private Sub btn_Limpar_Click(sender As Object, e As System.EventArgs) Handles btn_Limpar.Click
         Try
 
             ' Type_Cast runs before Formata_Campos so the cleared fields receive their formatting
@@ -109,7 +109,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub txt_NrDocumento_Inicial_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_NrDocumento_Inicial_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_NrDocumento_Inicial.Validating
         Try
 
             ' Each validation of the initial number overwrites the final one, so the range

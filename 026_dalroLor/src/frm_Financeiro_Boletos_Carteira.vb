@@ -978,7 +978,7 @@ Public Class frm_Financeiro_Boletos_Carteira
     ''' Looks the code up in the table by CD_CARTEIRA alone. When a row exists, Localizar loads it
     ''' using the bank number currently on screen.
     ''' </summary>
-    Private Sub txt_Codigo_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Codigo_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Codigo.Validating
         Try
             If (txt_Codigo.Text = txt_DescCampo) Then Exit Sub
             If IsNumeric(txt_Codigo.Text) Then

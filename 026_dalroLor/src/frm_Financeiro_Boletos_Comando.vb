@@ -912,7 +912,7 @@ Public Class frm_Financeiro_Boletos_Comando
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
     '
-    Private Sub txt_Codigo_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Codigo_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Codigo.Validating
         '
         Dim VarSQL As String
         '

@@ -1206,7 +1206,7 @@ Public Class frm_Financeiro_Boletos_Especies
 
     End Sub
 
-    Private Sub txt_Codigo_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Codigo_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Codigo.Validating
 
         Try
 

@@ -610,7 +610,7 @@ Partial Public Class frm_Financeiro_Cheques_Impressao_Coletiva
 #Region "EVENTOS DO CAMPO EMPRESA"
 
 
-    Private Sub txt_Empresa_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Empresa_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Empresa.GotFocus
 
         Try
 
@@ -624,7 +624,7 @@ Partial Public Class frm_Financeiro_Cheques_Impressao_Coletiva
 
     End Sub
 
-    Private Sub txt_Empresa_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Empresa_LostFocus(sender As Object, e As System.EventArgs) Handles txt_Empresa.LostFocus
 
         Try
 
@@ -638,13 +638,13 @@ Partial Public Class frm_Financeiro_Cheques_Impressao_Coletiva
 
     End Sub
 
-    Private Sub txt_Empresa_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Empresa_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Empresa.KeyPress
 
         e.KeyChar = Convert.ToChar(NumerosP(Convert.ToInt32(e.KeyChar)))
 
     End Sub
 
-    Private Sub txt_Empresa_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Empresa_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txt_Empresa.KeyDown
 
         Try
 
@@ -662,7 +662,7 @@ Partial Public Class frm_Financeiro_Cheques_Impressao_Coletiva
 
     End Sub
 
-    Private Sub txt_Empresa_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Empresa_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Empresa.Validating
 
         Try
 
@@ -752,7 +752,7 @@ Partial Public Class frm_Financeiro_Cheques_Impressao_Coletiva
 #Region "EVENTOS DO CAMPO FILIAL"
 
 
-    Private Sub txt_Filial_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Filial_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Filial.GotFocus
 
         Try
 

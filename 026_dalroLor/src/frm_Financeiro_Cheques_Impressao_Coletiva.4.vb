@@ -1,7 +1,7 @@
 Partial Public Class frm_Financeiro_Cheques_Impressao_Coletiva
     Inherits System.Windows.Forms.Form
 
-    Private Sub txt_Filial_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txt_Filial_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_Filial.LostFocus
 
         Try
             call SemFocus(Me, txt_Filial, 1)
@@ -14,13 +14,13 @@ Partial Public Class frm_Financeiro_Cheques_Impressao_Coletiva
         End Try
 
     End Sub
-    Private Sub txt_Filial_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Filial_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Filial.KeyPress
 
         ' The character returned by Numerosp replaces the typed key.
         e.KeyChar = Convert.ToChar(Numerosp(Convert.ToInt32(e.KeyChar)))
 
     End Sub
-    Private Sub txt_Filial_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Filial_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_Filial.KeyDown
 
         Try
 
@@ -34,7 +34,7 @@ Partial Public Class frm_Financeiro_Cheques_Impressao_Coletiva
         End Try
 
     End Sub
-    Private Sub txt_Filial_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Filial_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Filial.Validating
 
         Try
 
@@ -117,7 +117,7 @@ Partial Public Class frm_Financeiro_Cheques_Impressao_Coletiva
 
     End Sub
 
-    Private Sub txt_Entidade_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txt_Entidade_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_Entidade.GotFocus
 
         Try
             call ComFocus(Me, txt_Entidade, "Código da Entidade.", 1)
@@ -128,7 +128,7 @@ Partial Public Class frm_Financeiro_Cheques_Impressao_Coletiva
         End Try
 
     End Sub
-    Private Sub txt_Entidade_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txt_Entidade_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_Entidade.LostFocus
 
         Try
             call SemFocus(Me, txt_Entidade, 1)
@@ -139,12 +139,12 @@ Partial Public Class frm_Financeiro_Cheques_Impressao_Coletiva
         End Try
 
     End Sub
-    Private Sub txt_Entidade_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Entidade_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Entidade.KeyPress
 
         e.KeyChar = Convert.ToChar(Numerosp(Convert.ToInt32(e.KeyChar)))
 
     End Sub
-    Private Sub txt_Entidade_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Entidade_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_Entidade.KeyDown
 
         Try
 
@@ -157,7 +157,7 @@ Partial Public Class frm_Financeiro_Cheques_Impressao_Coletiva
         End Try
 
     End Sub
-    Private Sub txt_Entidade_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Entidade_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Entidade.Validating
 
         Try
 
@@ -225,23 +225,23 @@ Partial Public Class frm_Financeiro_Cheques_Impressao_Coletiva
 
     End Sub
 
-    Private Sub txt_DtInicial_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txt_DtInicial_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_DtInicial.GotFocus
 
         call ComFocus(Me, txt_DtInicial, "Data Inicial.", 0)
 
     End Sub
-    Private Sub txt_DtInicial_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txt_DtInicial_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_DtInicial.LostFocus
 
         call SemFocus(Me, txt_DtInicial, 1)
 
     End Sub
-    Private Sub txt_DtInicial_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_DtInicial_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_DtInicial.KeyPress
 
         ' The date boxes filter keys with Numeros, while the code boxes use Numerosp.
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
 
     End Sub
-    Private Sub txt_DtInicial_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_DtInicial_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_DtInicial.Validating
 
         Try
 
@@ -282,22 +282,22 @@ Partial Public Class frm_Financeiro_Cheques_Impressao_Coletiva
 
     End Sub
 
-    Private Sub txt_DtFinal_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txt_DtFinal_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_DtFinal.GotFocus
 
         call ComFocus(Me, txt_DtFinal, "Data Final.", 0)
 
     End Sub
-    Private Sub txt_DtFinal_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txt_DtFinal_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_DtFinal.LostFocus
 
         call SemFocus(Me, txt_DtFinal, 1)
 
     End Sub
-    Private Sub txt_DtFinal_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_DtFinal_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_DtFinal.KeyPress
 
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
 
     End Sub
-    Private Sub txt_DtFinal_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_DtFinal_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_DtFinal.Validating
 
         Try
 
@@ -343,7 +343,7 @@ Partial Public Class frm_Financeiro_Cheques_Impressao_Coletiva
 
     End Sub
 
-    Private Sub txt_VlInicial_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txt_VlInicial_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_VlInicial.GotFocus
 
         Try
             call ComFocus(Me, txt_VlInicial, "Valor Inicial de Pesquisa.", 0)
@@ -354,7 +354,7 @@ Partial Public Class frm_Financeiro_Cheques_Impressao_Coletiva
         End Try
 
     End Sub
-    Private Sub txt_VlInicial_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txt_VlInicial_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_VlInicial.LostFocus
 
         Try
             call SemFocus(Me, txt_VlInicial, 1)
@@ -365,14 +365,14 @@ Partial Public Class frm_Financeiro_Cheques_Impressao_Coletiva
         End Try
 
     End Sub
-    Private Sub txt_VlInicial_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_VlInicial_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_VlInicial.KeyPress
 
         ' NumerosD is given the focused box's current text along with the key, and its result
         ' replaces the typed character.
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
 
     End Sub
-    Private Sub txt_VlInicial_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_VlInicial_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_VlInicial.Validating
 
         Try
 
@@ -391,7 +391,7 @@ Partial Public Class frm_Financeiro_Cheques_Impressao_Coletiva
         End Try
 
     End Sub
-    Private Sub txt_VlFinal_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txt_VlFinal_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_VlFinal.GotFocus
 
         Try
             call ComFocus(Me, txt_VlFinal, "Valor Final de Pesquisa.", 0)
@@ -402,7 +402,7 @@ Partial Public Class frm_Financeiro_Cheques_Impressao_Coletiva
         End Try
 
     End Sub
-    Private Sub txt_VlFinal_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txt_VlFinal_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_VlFinal.LostFocus
 
         Try
             call SemFocus(Me, txt_VlFinal, 1)
@@ -413,12 +413,12 @@ Partial Public Class frm_Financeiro_Cheques_Impressao_Coletiva
         End Try
 
     End Sub
-    Private Sub txt_VlFinal_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_VlFinal_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_VlFinal.KeyPress
 
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
 
     End Sub
-    Private Sub txt_VlFinal_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_VlFinal_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_VlFinal.Validating
 
         Try
 
@@ -446,7 +446,7 @@ Partial Public Class frm_Financeiro_Cheques_Impressao_Coletiva
 
     End Sub
 
-    Private Sub txt_NrDocumento_Inicial_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txt_NrDocumento_Inicial_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_NrDocumento_Inicial.GotFocus
 
         Try
             call ComFocus(Me, txt_NrDocumento_Inicial, "Número do Documento Inicial.", 0)
@@ -457,12 +457,12 @@ Partial Public Class frm_Financeiro_Cheques_Impressao_Coletiva
         End Try
 
     End Sub
-    Private Sub txt_NrDocumento_Inicial_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_NrDocumento_Inicial_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_NrDocumento_Inicial.KeyPress
 
         e.KeyChar = Convert.ToChar(Numerosp(Convert.ToInt32(e.KeyChar)))
 
     End Sub
-    Private Sub txt_NrDocumento_Inicial_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txt_NrDocumento_Inicial_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_NrDocumento_Inicial.LostFocus
 
         Try
             call SemFocus(Me, txt_NrDocumento_Inicial, 1)
@@ -474,7 +474,7 @@ Partial Public Class frm_Financeiro_Cheques_Impressao_Coletiva
 
     End Sub
 
-    Private Sub txt_NrDocumento_Final_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txt_NrDocumento_Final_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_NrDocumento_Final.GotFocus
 
         Try
             call ComFocus(Me, txt_NrDocumento_Final, "Número do Documento Final.", 0)
@@ -485,12 +485,12 @@ Partial Public Class frm_Financeiro_Cheques_Impressao_Coletiva
         End Try
 
     End Sub
-    Private Sub txt_NrDocumento_Final_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_NrDocumento_Final_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_NrDocumento_Final.KeyPress
 
         e.KeyChar = Convert.ToChar(Numerosp(Convert.ToInt32(e.KeyChar)))
 
     End Sub
-    Private Sub txt_NrDocumento_Final_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txt_NrDocumento_Final_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_NrDocumento_Final.LostFocus
 
         Try
             call SemFocus(Me, txt_NrDocumento_Final, 1)
@@ -518,7 +518,7 @@ Partial Public Class frm_Financeiro_Cheques_Impressao_Coletiva
 
     End Sub
 
-    Private Sub btn_Pesquisar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Pesquisar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Pesquisar.Click
 
         Try
             ' The button sends the key configured for Cd_Pesquisar instead of running a search
@@ -532,7 +532,7 @@ Partial Public Class frm_Financeiro_Cheques_Impressao_Coletiva
         End Try
 
     End Sub
-    Private Sub btn_Sair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Sair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Sair.Click
 
         Try
             ' Like the search button, exit goes through the key configured for Cd_Sair.
@@ -544,7 +544,7 @@ Partial Public Class frm_Financeiro_Cheques_Impressao_Coletiva
         End Try
 
     End Sub
-    Private Sub btn_Limpar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Limpar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Limpar.Click
 
         Try
             ' Type_Cast runs before Formata_Campos so the formatting applies to the emptied
@@ -560,7 +560,7 @@ Partial Public Class frm_Financeiro_Cheques_Impressao_Coletiva
 
     End Sub
 
-    Private Sub txt_NrDocumento_Inicial_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_NrDocumento_Inicial_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_NrDocumento_Inicial.Validating
 
         Try
 

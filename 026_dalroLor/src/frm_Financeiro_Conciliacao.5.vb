@@ -150,20 +150,20 @@ Partial Public Class frm_Financeiro_Conciliacao
     End Sub
 
 #Region "Cód da Empresa"
-    Private Sub txt_Empresa_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Empresa_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Empresa.GotFocus
         Call ComFocus(Me, txt_Empresa, "Código da Empresa.", 1)
     End Sub
 
-    Private Sub txt_Empresa_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Empresa_LostFocus(sender As Object, e As System.EventArgs) Handles txt_Empresa.LostFocus
         Call SemFocus(Me, txt_Empresa, 1)
     End Sub
 
-    Private Sub txt_Empresa_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Empresa_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Empresa.KeyPress
         ' Each key is passed through NumerosP, which may replace the typed character.
         e.KeyChar = Convert.ToChar(NumerosP(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Empresa_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Empresa_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles txt_Empresa.KeyDown
         Try
 
             If e.KeyCode = Cd_Campo_Pesq Then
@@ -176,7 +176,7 @@ Partial Public Class frm_Financeiro_Conciliacao
         End Try
     End Sub
 
-    Private Sub txt_Empresa_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Empresa_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Empresa.Validating
         Try
 
             ' When the box holds txt_DescCampo, no lookup runs, and the description and error icon
@@ -242,19 +242,19 @@ Partial Public Class frm_Financeiro_Conciliacao
 #End Region
 
 #Region "Cód da Filial"
-    Private Sub txt_Filial_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Filial_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Filial.GotFocus
         Call ComFocus(Me, txt_Filial, "Código da Filial.", 1)
     End Sub
 
-    Private Sub txt_Filial_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Filial_LostFocus(sender As Object, e As System.EventArgs) Handles txt_Filial.LostFocus
         Call SemFocus(Me, txt_Filial, 1)
     End Sub
 
-    Private Sub txt_Filial_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Filial_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Filial.KeyPress
         e.KeyChar = Convert.ToChar(NumerosP(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Filial_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Filial_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles txt_Filial.KeyDown
         Try
 
 
@@ -267,7 +267,7 @@ Partial Public Class frm_Financeiro_Conciliacao
         End Try
     End Sub
 
-    Private Sub txt_Filial_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Filial_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Filial.Validating
         Try
 
             If txt_Filial.Text = txt_DescCampo Then
@@ -330,19 +330,19 @@ Partial Public Class frm_Financeiro_Conciliacao
 #End Region
 
 #Region "Cód da Entidade"
-    Private Sub txt_Entidade_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Entidade_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Entidade.GotFocus
         Call ComFocus(Me, txt_Entidade, "Código da Entidade.", 1)
     End Sub
 
-    Private Sub txt_Entidade_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Entidade_LostFocus(sender As Object, e As System.EventArgs) Handles txt_Entidade.LostFocus
         Call SemFocus(Me, txt_Entidade, 1)
     End Sub
 
-    Private Sub txt_Entidade_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Entidade_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Entidade.KeyPress
         e.KeyChar = Convert.ToChar(NumerosP(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Entidade_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Entidade_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles txt_Entidade.KeyDown
         Try
 
             If e.KeyCode = Cd_Campo_Pesq Then
@@ -354,7 +354,7 @@ Partial Public Class frm_Financeiro_Conciliacao
         End Try
     End Sub
 
-    Private Sub txt_Entidade_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Entidade_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Entidade.Validating
         Try
 
             If txt_Entidade.Text = txt_DescCampo Then
@@ -415,19 +415,19 @@ Partial Public Class frm_Financeiro_Conciliacao
 #End Region
 
 #Region "Data Inicial"
-    Private Sub txt_DtInicial_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_DtInicial_GotFocus(sender As Object, e As System.EventArgs) Handles txt_DtInicial.GotFocus
         Call ComFocus(Me, txt_DtInicial, "Data Inicial.", 0)
     End Sub
 
-    Private Sub txt_DtInicial_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_DtInicial_LostFocus(sender As Object, e As System.EventArgs) Handles txt_DtInicial.LostFocus
         Call SemFocus(Me, txt_DtInicial, 1)
     End Sub
 
-    Private Sub txt_DtInicial_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_DtInicial_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_DtInicial.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_DtInicial_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_DtInicial_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_DtInicial.Validating
         Try
 
             ' A blank initial date is allowed and skips date validation.
@@ -457,19 +457,19 @@ Partial Public Class frm_Financeiro_Conciliacao
 #End Region
 
 #Region "Data Final"
-    Private Sub txt_DtFinal_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_DtFinal_GotFocus(sender As Object, e As System.EventArgs) Handles txt_DtFinal.GotFocus
         Call ComFocus(Me, txt_DtFinal, "Data Final.", 0)
     End Sub
 
-    Private Sub txt_DtFinal_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_DtFinal_LostFocus(sender As Object, e As System.EventArgs) Handles txt_DtFinal.LostFocus
         Call SemFocus(Me, txt_DtFinal, 1)
     End Sub
 
-    Private Sub txt_DtFinal_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_DtFinal_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_DtFinal.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_DtFinal_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_DtFinal_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_DtFinal.Validating
         Try
 
             If Trim(txt_DtFinal.Text) <> "" Then
@@ -520,7 +520,7 @@ Partial Public Class frm_Financeiro_Conciliacao
     ''' <summary>
     ''' The reload comes after the change so the grid and totals show the new reconciliation state.
     ''' </summary>
-    Private Sub btn_Conciliar_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btn_Conciliar_Click(sender As System.Object, e As System.EventArgs) Handles btn_Conciliar.Click
         Call Conciliar()
         Call Get_Lancamentos()
     End Sub
@@ -546,7 +546,7 @@ Partial Public Class frm_Financeiro_Conciliacao
         End Try
     End Sub
 
-    Private Sub btn_Pesquisar_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btn_Pesquisar_Click(sender As System.Object, e As System.EventArgs) Handles btn_Pesquisar.Click
         Try
 
             ' Routed through the Cd_Pesquisar branch of KeyDown, the same as the keyboard
@@ -557,7 +557,7 @@ Partial Public Class frm_Financeiro_Conciliacao
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub btn_Sair_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btn_Sair_Click(sender As System.Object, e As System.EventArgs) Handles btn_Sair.Click
         Try
 
             ' Routed through the Cd_Sair branch of KeyDown, which closes the form.
@@ -568,7 +568,7 @@ Partial Public Class frm_Financeiro_Conciliacao
         End Try
     End Sub
 
-    Private Sub btn_Limpar_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btn_Limpar_Click(sender As System.Object, e As System.EventArgs) Handles btn_Limpar.Click
         Try
 
 
@@ -583,15 +583,15 @@ Partial Public Class frm_Financeiro_Conciliacao
 #End Region
 
 #Region "Cód Conta Corrente"
-    Private Sub txt_Conta_Corrente_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Conta_Corrente_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Conta_Corrente.GotFocus
         Call ComFocus(Me, txt_Conta_Corrente, "Código da Conta Corrente.", 0)
     End Sub
 
-    Private Sub txt_Conta_Corrente_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Conta_Corrente_LostFocus(sender As Object, e As System.EventArgs) Handles txt_Conta_Corrente.LostFocus
         Call SemFocus(Me, txt_Conta_Corrente, 1)
     End Sub
 
-    Private Sub txt_Conta_Corrente_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Conta_Corrente_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles txt_Conta_Corrente.KeyDown
         Try
 
             If e.KeyCode = Cd_Campo_Pesq Then
@@ -603,7 +603,7 @@ Partial Public Class frm_Financeiro_Conciliacao
         End Try
     End Sub
 
-    Private Sub txt_Conta_Corrente_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Conta_Corrente_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Conta_Corrente.KeyPress
         ' Each key is passed through Letras, which may replace the typed character.
         e.KeyChar = Letras(e.KeyChar, True)
     End Sub

@@ -6,7 +6,7 @@ Imports System.Data.OleDb
 Partial Public Class frm_Financeiro_Conciliacao
     Inherits System.Windows.Forms.Form
 
-    Private Sub txt_Conta_Corrente_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Conta_Corrente_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Conta_Corrente.Validating
         Try
             ' An empty code shows the error but does not set e.Cancel, so focus can still leave
             ' the field.
@@ -98,20 +98,20 @@ Partial Public Class frm_Financeiro_Conciliacao
         End Try
     End Sub
 
-    Private Sub txt_DtConciliacao_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_DtConciliacao_GotFocus(sender As Object, e As EventArgs) Handles txt_DtConciliacao.GotFocus
         Call ComFocus(Me, txt_DtConciliacao, "Data de Recebimento.", 0)
     End Sub
 
-    Private Sub txt_DtConciliacao_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_DtConciliacao_LostFocus(sender As Object, e As EventArgs) Handles txt_DtConciliacao.LostFocus
         Call SemFocus(Me, txt_DtConciliacao, 1)
     End Sub
 
-    Private Sub txt_DtConciliacao_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_DtConciliacao_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_DtConciliacao.KeyPress
         ' Each key is passed through Numeros before it reaches the box.
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_DtConciliacao_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_DtConciliacao_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_DtConciliacao.Validating
         Try
             ' An empty date is accepted. A date that Format_Data rejects keeps focus in the field.
             If Trim(txt_DtConciliacao.Text) <> "" Then
@@ -126,7 +126,7 @@ Partial Public Class frm_Financeiro_Conciliacao
         End Try
     End Sub
 
-    Private Sub btn_Todos_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Todos_Click(sender As Object, e As EventArgs) Handles btn_Todos.Click
         Try
             frm_Principal.st_Status.Text = "Aguarde... Atualizando Status Conciliação."
             System.Windows.Forms.Application.DoEvents()

@@ -345,16 +345,16 @@ Partial Public Class frm_Financeiro_Conciliacao_Extrato_Manual
 #End Region
 #Region "Controles"
 #Region "txt_Empresa"
-    Private Sub txt_Empresa_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Empresa_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Empresa.GotFocus
         Call ComFocus(Me, txt_Empresa, "Código da Empresa.", 1)
     End Sub
-    Private Sub txt_Empresa_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Empresa_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Empresa.LostFocus
         Call SemFocus(Me, txt_Empresa, 1)
     End Sub
-    Private Sub txt_Empresa_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Empresa_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Empresa.KeyPress
         e.KeyChar = Convert.ToChar(NumerosP(Convert.ToInt32(e.KeyChar)))
     End Sub
-    Private Sub txt_Empresa_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Empresa_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_Empresa.KeyDown
         Try
             ' The search key opens the company lookup as if its button had been clicked.
             If e.KeyCode = Cd_Campo_Pesq Then

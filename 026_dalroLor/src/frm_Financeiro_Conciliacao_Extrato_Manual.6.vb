@@ -6,7 +6,7 @@ Partial Public Class frm_Financeiro_Conciliacao_Extrato_Manual
 
     '1 Código
     'Código da Empresa
-    Private Sub txt_Empresa_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Empresa_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Empresa.Validating
         Try
             ' When the box still holds txt_DescCampo, validation returns at once, so no lookup
             ' runs and no error is set or cleared.
@@ -72,16 +72,16 @@ Partial Public Class frm_Financeiro_Conciliacao_Extrato_Manual
 
     '2 Código
     'Código da Filial
-    Private Sub txt_Filial_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Filial_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Filial.GotFocus
         Call ComFocus(Me, txt_Filial, "Código da Filial.", 1)
     End Sub
-    Private Sub txt_Filial_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Filial_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Filial.LostFocus
         Call SemFocus(Me, txt_Filial, 1)
     End Sub
-    Private Sub txt_Filial_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Filial_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Filial.KeyPress
         e.KeyChar = Convert.ToChar(NumerosP(Convert.ToInt32(e.KeyChar)))
     End Sub
-    Private Sub txt_Filial_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+    Private Sub txt_Filial_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles txt_Filial.KeyDown
         Try
             ' The search key opens the branch search just as the button does.
             If (e.KeyCode = Cd_Campo_Pesq) Then btn_Filial_Click(sender, e)
@@ -91,7 +91,7 @@ Partial Public Class frm_Financeiro_Conciliacao_Extrato_Manual
                         System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub txt_Filial_Validating(ByVal sender As Object, ByVal e As CancelEventArgs)
+    Private Sub txt_Filial_Validating(ByVal sender As Object, ByVal e As CancelEventArgs) Handles txt_Filial.Validating
         Try
             If (txt_Filial.Text = txt_DescCampo) Then Exit Sub
             If IsNumeric(txt_Filial.Text) Then
@@ -145,16 +145,16 @@ Partial Public Class frm_Financeiro_Conciliacao_Extrato_Manual
 
     '3 Código
     'Código da Entidade
-    Private Sub txt_Entidade_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Entidade_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Entidade.GotFocus
         Call ComFocus(Me, txt_Entidade, "Código da Entidade.", 1)
     End Sub
-    Private Sub txt_Entidade_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Entidade_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Entidade.LostFocus
         Call SemFocus(Me, txt_Entidade, 1)
     End Sub
-    Private Sub txt_Entidade_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Entidade_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Entidade.KeyPress
         e.KeyChar = Letras(e.KeyChar, True)
     End Sub
-    Private Sub txt_Entidade_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Entidade_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_Entidade.KeyDown
         Try
             If (e.KeyCode = Cd_Campo_Pesq) Then btn_Entidade_Click(sender, e)
         Catch ex As Exception
@@ -163,7 +163,7 @@ Partial Public Class frm_Financeiro_Conciliacao_Extrato_Manual
                         System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub txt_Entidade_Validating(ByVal sender As Object, ByVal e As CancelEventArgs)
+    Private Sub txt_Entidade_Validating(ByVal sender As Object, ByVal e As CancelEventArgs) Handles txt_Entidade.Validating
         Try
             If (txt_Entidade.Text = txt_DescCampo) Then Exit Sub
             If IsNumeric(txt_Entidade.Text) Then
@@ -218,16 +218,16 @@ Partial Public Class frm_Financeiro_Conciliacao_Extrato_Manual
         End Try
     End Sub
     'DtInicial
-    Private Sub txt_DtInicial_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_DtInicial_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DtInicial.GotFocus
         Call ComFocus(Me, txt_DtInicial, "Data Inicial.", 0)
     End Sub
-    Private Sub txt_DtInicial_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_DtInicial_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DtInicial.LostFocus
         Call SemFocus(Me, txt_DtInicial, 1)
     End Sub
-    Private Sub txt_DtInicial_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_DtInicial_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_DtInicial.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
-    Private Sub txt_DtInicial_Validating(ByVal sender As Object, ByVal e As CancelEventArgs)
+    Private Sub txt_DtInicial_Validating(ByVal sender As Object, ByVal e As CancelEventArgs) Handles txt_DtInicial.Validating
         Try
             If Trim(txt_DtInicial.Text) <> "" Then
                 If Not Format_Data(txt_DtInicial, txt_DtInicial.Text) Then
@@ -253,16 +253,16 @@ Partial Public Class frm_Financeiro_Conciliacao_Extrato_Manual
         End Try
     End Sub
     'DtFinal
-    Private Sub txt_DtFinal_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_DtFinal_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DtFinal.GotFocus
         Call ComFocus(Me, txt_DtFinal, "Data Final.", 0)
     End Sub
-    Private Sub txt_DtFinal_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_DtFinal_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DtFinal.LostFocus
         Call SemFocus(Me, txt_DtFinal, 1)
     End Sub
-    Private Sub txt_DtFinal_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_DtFinal_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_DtFinal.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
-    Private Sub txt_DtFinal_Validating(ByVal sender As Object, ByVal e As CancelEventArgs)
+    Private Sub txt_DtFinal_Validating(ByVal sender As Object, ByVal e As CancelEventArgs) Handles txt_DtFinal.Validating
         Try
             If Trim(txt_DtFinal.Text) <> "" Then
                 If Not Format_Data(txt_DtFinal, txt_DtFinal.Text) Then
@@ -297,7 +297,7 @@ Partial Public Class frm_Financeiro_Conciliacao_Extrato_Manual
                         System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub btn_Conciliar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Conciliar_Click(sender As Object, e As EventArgs) Handles btn_Conciliar.Click
         Call Conciliar()
     End Sub
 
@@ -319,7 +319,7 @@ Partial Public Class frm_Financeiro_Conciliacao_Extrato_Manual
         End Try
     End Sub
 
-    Private Sub btn_Pesquisar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Pesquisar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Pesquisar.Click
         Try
             ' Search runs through the key mapped to Cd_Pesquisar rather than a direct call.
             System.Windows.Forms.SendKeys.Send("{" & _
@@ -332,7 +332,7 @@ Partial Public Class frm_Financeiro_Conciliacao_Extrato_Manual
         End Try
     End Sub
 
-    Private Sub btn_Sair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Sair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Sair.Click
         Try
             ' Exit runs through the key mapped to Cd_Sair, the same as pressing it.
             System.Windows.Forms.SendKeys.Send("{" & _
@@ -345,7 +345,7 @@ Partial Public Class frm_Financeiro_Conciliacao_Extrato_Manual
         End Try
     End Sub
 
-    Private Sub btn_Limpar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Limpar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Limpar.Click
         Try
             ' Formata_Campos runs after Type_Cast, as it does after loading settings on Shown.
             Call Type_Cast(Me)
@@ -357,15 +357,15 @@ Partial Public Class frm_Financeiro_Conciliacao_Extrato_Manual
         End Try
     End Sub
 
-    Private Sub txt_Conta_Corrente_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txt_Conta_Corrente_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_Conta_Corrente.GotFocus
         Call ComFocus(Me, txt_Conta_Corrente, "Código da Conta Corrente.", 0)
     End Sub
 
-    Private Sub txt_Conta_Corrente_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txt_Conta_Corrente_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_Conta_Corrente.LostFocus
         Call SemFocus(Me, txt_Conta_Corrente, 1)
     End Sub
 
-    Private Sub txt_Conta_Corrente_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Conta_Corrente_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_Conta_Corrente.KeyDown
         Try
             ' The search key opens the current-account search, like the button.
             If e.KeyCode = Cd_Campo_Pesq Then btn_Conta_Corrente_Click(sender, e)
@@ -376,7 +376,7 @@ Partial Public Class frm_Financeiro_Conciliacao_Extrato_Manual
         End Try
     End Sub
 
-    Private Sub txt_Conta_Corrente_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Conta_Corrente_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Conta_Corrente.KeyPress
         e.KeyChar = Letras(e.KeyChar, True)
     End Sub
 End Class

@@ -5,7 +5,7 @@ Imports Mivorio.Empresarial.Bibliotecas
 Partial Public Class frm_Financeiro_Conciliacao_Extrato_Manual
     Inherits System.Windows.Forms.Form
 
-    Private Sub txt_Conta_Corrente_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Conta_Corrente_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Conta_Corrente.Validating
         Try
             If txt_Conta_Corrente.Text = "" Then
                 lbl_Conta_Corrente.Text = ""
@@ -113,19 +113,19 @@ Partial Public Class frm_Financeiro_Conciliacao_Extrato_Manual
         End Try
     End Sub
 
-    Private Sub txt_DtConciliacao_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_DtConciliacao_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DtConciliacao.GotFocus
         ComFocus(Me, txt_DtConciliacao, "Data de Recebimento.", 0)
     End Sub
 
-    Private Sub txt_DtConciliacao_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_DtConciliacao_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DtConciliacao.LostFocus
         SemFocus(Me, txt_DtConciliacao, 1)
     End Sub
 
-    Private Sub txt_DtConciliacao_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_DtConciliacao_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_DtConciliacao.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_DtConciliacao_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_DtConciliacao_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_DtConciliacao.Validating
         Try
             ' An empty date is accepted; only non-blank text has to pass Format_Data.
             If Trim(txt_DtConciliacao.Text) <> "" Then
@@ -138,7 +138,7 @@ Partial Public Class frm_Financeiro_Conciliacao_Extrato_Manual
         End Try
     End Sub
 
-    Private Sub btn_Todos_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btn_Todos_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Todos.Click
         Try
 
             frm_Principal.st_Status.Text = "Aguarde... Atualizando Status Conciliação."

@@ -1068,7 +1068,7 @@ Public Class frm_Financeiro_Convenios_Ocorrencias
     Private Sub txt_Codigo_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Codigo.KeyPress
         e.KeyChar = Letras(e.KeyChar, False)
     End Sub
-    Private Sub txt_Codigo_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_Codigo_Validating(sender As Object, e As CancelEventArgs) Handles txt_Codigo.Validating
         Try
             '
             If txt_Codigo.Text = txt_DescCampo Then Exit Sub

@@ -10,7 +10,7 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
 
 #Region " Chamadas do EShow "
 
-    Private Sub txt_VlFinal_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_VlFinal_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_VlFinal.Validating
         Try
 
             Call Formata_Campos()
@@ -29,19 +29,19 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
         End Try
     End Sub
 
-    Private Sub txt_NrDocumento_Inicial_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_NrDocumento_Inicial_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_NrDocumento_Inicial.GotFocus
         Call ComFocus(Me, txt_NrDocumento_Inicial, "Número do Documento Inicial.", 0)
     End Sub
 
-    Private Sub txt_NrDocumento_Inicial_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_NrDocumento_Inicial_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_NrDocumento_Inicial.KeyPress
         e.KeyChar = Convert.ToChar(Funcoes.NumerosP(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_NrDocumento_Inicial_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_NrDocumento_Inicial_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_NrDocumento_Inicial.LostFocus
         Call SemFocus(Me, txt_NrDocumento_Inicial, 1)
     End Sub
 
-    Private Sub txt_NrDocumento_Final_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_NrDocumento_Final_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_NrDocumento_Final.GotFocus
         Try
 
             Call ComFocus(Me, txt_NrDocumento_Final, "Número do Documento Final.", 0)
@@ -50,11 +50,11 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
         End Try
     End Sub
 
-    Private Sub txt_NrDocumento_Final_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_NrDocumento_Final_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_NrDocumento_Final.KeyPress
         e.KeyChar = Convert.ToChar(Funcoes.NumerosP(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_NrDocumento_Final_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_NrDocumento_Final_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_NrDocumento_Final.LostFocus
         Try
 
             Call SemFocus(Me, txt_NrDocumento_Final, 1)
@@ -92,7 +92,7 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
 
     End Sub
 
-    Private Sub btn_Pesquisar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Pesquisar_Click(sender As Object, e As EventArgs) Handles btn_Pesquisar.Click
         Try
 
             ' The button sends the configured shortcut key to the focused control, so the form's
@@ -103,7 +103,7 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
         End Try
     End Sub
 
-    Private Sub btn_Sair_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Sair_Click(sender As Object, e As EventArgs) Handles btn_Sair.Click
         Try
 
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Sair) & "}")
@@ -112,7 +112,7 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
         End Try
     End Sub
 
-    Private Sub btn_Limpar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Limpar_Click(sender As Object, e As EventArgs) Handles btn_Limpar.Click
         Try
 
             Call Type_Cast(Me)
@@ -125,7 +125,7 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
 
 #Region " Arquivo "
 
-    Private Sub txt_NrDocumento_Inicial_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_NrDocumento_Inicial_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_NrDocumento_Inicial.Validating
         Try
 
             ' Leaving the initial number copies it over the final one. The final value must be

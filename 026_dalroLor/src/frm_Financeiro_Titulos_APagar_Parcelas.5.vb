@@ -115,7 +115,7 @@ Partial Public Class frm_Financeiro_Titulos_APagar_Parcelas
     End Function
 
 
-    Private Sub frm_Financeiro_Titulos_APagar_Parcelas_FormClosed(sender As Object, e As FormClosedEventArgs)
+    Private Sub frm_Financeiro_Titulos_APagar_Parcelas_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
         Try
             ' A State of 1 means the recordset is open. Calling Close on one that is already
             ' closed raises an error in ADO.
@@ -145,7 +145,7 @@ Partial Public Class frm_Financeiro_Titulos_APagar_Parcelas
     ''' e.Shift = 0 means Shift is not held, so a Shift combination with the same key does nothing
     ''' here.
     ''' </summary>
-    Private Sub frm_Financeiro_Titulos_APagar_Parcelas_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub frm_Financeiro_Titulos_APagar_Parcelas_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
         Try
             If e.KeyCode = Cd_Novo And e.Shift = 0 Then
                 e.Handled = False
@@ -197,7 +197,7 @@ Partial Public Class frm_Financeiro_Titulos_APagar_Parcelas
 
     End Sub
 
-    Private Sub frm_Financeiro_Titulos_APagar_Parcelas_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub frm_Financeiro_Titulos_APagar_Parcelas_KeyPress(sender As Object, e As KeyPressEventArgs) Handles MyBase.KeyPress
         Try
             Call Enter_Tab(Me, e)
         Catch Ex As Exception
@@ -206,7 +206,7 @@ Partial Public Class frm_Financeiro_Titulos_APagar_Parcelas
 
     End Sub
 
-    Private Sub frm_Financeiro_Titulos_APagar_Parcelas_Shown(sender As Object, e As EventArgs)
+    Private Sub frm_Financeiro_Titulos_APagar_Parcelas_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         Try
             Get_Permissao_Usuario(TbPermissoes, Me)
             Call Dicas_BarraMenu(Me, Nav_Bar)
@@ -311,7 +311,7 @@ Partial Public Class frm_Financeiro_Titulos_APagar_Parcelas
         Me.txt_ValorOutrasEntidades.Enabled = geraDdaCarteira
     End Sub
 
-    Private Sub frm_Financeiro_Titulos_APagar_Parcelas_Load(sender As Object, e As EventArgs)
+    Private Sub frm_Financeiro_Titulos_APagar_Parcelas_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' The tab order is set left to right, then top to bottom, before focus handling is
         ' attached to the fields.
         Dim tabManagerControl As New nMivorio.TabOrder.TabOrderManager(Me)
@@ -370,7 +370,7 @@ Partial Public Class frm_Financeiro_Titulos_APagar_Parcelas
             AndAlso CDbl(ed_VlLancamento.Text) = valorParcelas + totalImpostos
     End Function
 
-    Private Sub frm_Financeiro_Titulos_APagar_Parcelas_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub frm_Financeiro_Titulos_APagar_Parcelas_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
         Dim response As MsgBoxResult
 
         Try

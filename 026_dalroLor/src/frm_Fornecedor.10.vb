@@ -48,7 +48,7 @@ Partial Public Class frm_Fornecedor
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub txt_Bairro_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Bairro_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Bairro.Validating
         Try
 
             ' A blank district shows the error icon but does not cancel, so focus can still leave

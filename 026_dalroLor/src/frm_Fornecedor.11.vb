@@ -3,7 +3,7 @@ Imports ADODB
 Partial Public Class frm_Fornecedor
     Inherits System.Windows.Forms.Form
 
-    Private Sub txt_Celular_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Celular_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Celular.Validating
         Try
             ' Text equal to txt_DescCampo is left as it is, with no check or formatting.
             If txt_Celular.Text = txt_DescCampo Then Exit Sub
@@ -81,7 +81,7 @@ Partial Public Class frm_Fornecedor
 
     End Sub
 
-    Private Sub txt_Endereco_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Endereco_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Endereco.Validating
 
         Try
 
@@ -105,7 +105,7 @@ Partial Public Class frm_Fornecedor
 
     End Sub
 
-    Private Sub txt_Letra_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Letra_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Letra.GotFocus
 
         Try
 
@@ -120,13 +120,13 @@ Partial Public Class frm_Fornecedor
 
     End Sub
 
-    Private Sub txt_Letra_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Letra_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Letra.KeyPress
 
         e.KeyChar = Letras(e.KeyChar, False)
 
     End Sub
 
-    Private Sub txt_Letra_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Letra_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Letra.LostFocus
 
         Try
 
@@ -289,7 +289,7 @@ Partial Public Class frm_Fornecedor
 
     End Sub
 
-    Private Sub txt_Numero_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Numero_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Numero.Validating
 
         Try
 

@@ -442,7 +442,7 @@ Partial Public Class frm_Fornecedor
     ''' <summary>
     ''' There is no Handles clause, so this runs only if attached with AddHandler.
     ''' </summary>
-    Private Sub txt_Endereco_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txt_Endereco_TextChanged(sender As Object, e As EventArgs) Handles txt_Endereco.TextChanged
         ValidarBotaoBuscarCep()
     End Sub
 

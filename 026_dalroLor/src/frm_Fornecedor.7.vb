@@ -396,7 +396,7 @@ Partial Public Class frm_Fornecedor
         btnTipoLogradouro.Enabled = habilitarCamposCidasc
     End Sub
 
-    Private Sub txt_IE_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_IE_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_IE.GotFocus
         Try
             Call ComFocus(Me, txt_IE, "Inscrição Estadual.", 0)
         Catch ex As Exception
@@ -404,11 +404,11 @@ Partial Public Class frm_Fornecedor
         End Try
     End Sub
 
-    Private Sub txt_IE_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_IE_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_IE.KeyPress
         e.KeyChar = Letras(e.KeyChar, False)
     End Sub
 
-    Private Sub txt_IE_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_IE_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_IE.LostFocus
         Try
             Call SemFocus(Me, txt_IE, 1)
         Catch ex As Exception
@@ -449,7 +449,7 @@ Partial Public Class frm_Fornecedor
         End Try
     End Sub
 
-    Private Sub btn_Novo_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btn_Novo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Novo.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Novo) & "}")
         Catch ex As Exception
@@ -457,7 +457,7 @@ Partial Public Class frm_Fornecedor
         End Try
     End Sub
 
-    Private Sub btn_Editar_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btn_Editar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Editar.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Editar) & "}")
         Catch ex As Exception
@@ -465,7 +465,7 @@ Partial Public Class frm_Fornecedor
         End Try
     End Sub
 
-    Private Sub btn_Excluir_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btn_Excluir_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Excluir.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Excluir) & "}")
         Catch ex As Exception
@@ -473,7 +473,7 @@ Partial Public Class frm_Fornecedor
         End Try
     End Sub
 
-    Private Sub btn_Pesquisar_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btn_Pesquisar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Pesquisar.Click
         Try
             ' frm_Chamou is set before the key is sent, so it is already in place when KeyDown
             ' runs the search.
@@ -484,7 +484,7 @@ Partial Public Class frm_Fornecedor
         End Try
     End Sub
 
-    Private Sub btn_Salvar_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btn_Salvar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Salvar.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Salvar) & "}")
         Catch ex As Exception
@@ -492,7 +492,7 @@ Partial Public Class frm_Fornecedor
         End Try
     End Sub
 
-    Private Sub btn_Cancelar_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btn_Cancelar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Cancelar.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Cancelar) & "}")
         Catch ex As Exception
@@ -500,7 +500,7 @@ Partial Public Class frm_Fornecedor
         End Try
     End Sub
 
-    Private Sub btn_Ajuda_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btn_Ajuda_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Ajuda.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Ajuda) & "}")
         Catch ex As Exception
@@ -508,7 +508,7 @@ Partial Public Class frm_Fornecedor
         End Try
     End Sub
 
-    Private Sub btn_Informacao_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btn_Informacao_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Informacao.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_InfoTab) & "}")
         Catch ex As Exception
@@ -516,7 +516,7 @@ Partial Public Class frm_Fornecedor
         End Try
     End Sub
 
-    Private Sub btn_Sair_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btn_Sair_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Sair.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Sair) & "}")
         Catch ex As Exception
@@ -524,7 +524,7 @@ Partial Public Class frm_Fornecedor
         End Try
     End Sub
 
-    Private Sub txt_Regiao_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txt_Regiao_TextChanged(sender As Object, e As EventArgs) Handles txt_Regiao.TextChanged
 
     End Sub
 End Class

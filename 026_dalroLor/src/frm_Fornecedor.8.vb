@@ -39,11 +39,11 @@ Partial Public Class frm_Fornecedor
         End Try
     End Sub
 
-    Private Sub txt_NrCNPJ_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_NrCNPJ_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_NrCNPJ.GotFocus
         ComFocus(Me, txt_NrCNPJ, "Número do CNPJ/CPF.")
     End Sub
 
-    Private Sub txt_NrCNPJ_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_NrCNPJ_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_NrCNPJ.LostFocus
         SemFocus(Me, txt_NrCNPJ)
     End Sub
 
@@ -51,7 +51,7 @@ Partial Public Class frm_Fornecedor
     ''' Only the error icon reports a problem here: e.Cancel is never set, so focus still leaves the
     ''' field when the number is missing or fails a check.
     ''' </summary>
-    Private Sub txt_NrCNPJ_Validating(ByVal sender As Object, ByVal e As CancelEventArgs)
+    Private Sub txt_NrCNPJ_Validating(ByVal sender As Object, ByVal e As CancelEventArgs) Handles txt_NrCNPJ.Validating
         Try
             If Trim(txt_NrCNPJ.Text) = "" Then
                 Provider_Erro(frm_Principal.ErrorProvider, txt_NrCNPJ, "Número do CNPJ / CPF é Obrigatório.")
@@ -112,7 +112,7 @@ Partial Public Class frm_Fornecedor
         End Try
     End Sub
 
-    Private Sub txt_Entidade_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Entidade_GotFocus(sender As Object, e As EventArgs) Handles txt_Entidade.GotFocus
         Try
             ComFocus(Me, txt_Entidade, "Razão Social do Fornecedor.")
         Catch ex As Exception
@@ -120,12 +120,12 @@ Partial Public Class frm_Fornecedor
         End Try
     End Sub
 
-    Private Sub txt_Entidade_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Entidade_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Entidade.KeyPress
         ' Whatever Letras returns replaces the typed key before the TextBox receives it.
         e.KeyChar = Letras(e.KeyChar)
     End Sub
 
-    Private Sub txt_Entidade_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Entidade_LostFocus(sender As Object, e As EventArgs) Handles txt_Entidade.LostFocus
         Try
             SemFocus(Me, txt_Entidade)
         Catch ex As Exception
@@ -133,7 +133,7 @@ Partial Public Class frm_Fornecedor
         End Try
     End Sub
 
-    Private Sub txt_Entidade_Validating(ByVal sender As Object, ByVal e As CancelEventArgs)
+    Private Sub txt_Entidade_Validating(ByVal sender As Object, ByVal e As CancelEventArgs) Handles txt_Entidade.Validating
         Try
             If Trim(txt_Entidade.Text) = "" Then
                 Provider_Erro(frm_Principal.ErrorProvider, txt_Entidade, "Nome do Fornecedor é Obrigatório.")
@@ -149,7 +149,7 @@ Partial Public Class frm_Fornecedor
         End Try
     End Sub
 
-    Private Sub txt_Fantasia_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Fantasia_GotFocus(sender As Object, e As EventArgs) Handles txt_Fantasia.GotFocus
         Try
             ComFocus(Me, txt_Fantasia, "Nome Fantasia do Fornecedor.")
         Catch ex As Exception
@@ -157,11 +157,11 @@ Partial Public Class frm_Fornecedor
         End Try
     End Sub
 
-    Private Sub txt_Fantasia_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Fantasia_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Fantasia.KeyPress
         e.KeyChar = Letras(e.KeyChar)
     End Sub
 
-    Private Sub txt_Fantasia_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Fantasia_LostFocus(sender As Object, e As EventArgs) Handles txt_Fantasia.LostFocus
         Try
             SemFocus(Me, txt_Fantasia)
         Catch ex As Exception
@@ -169,7 +169,7 @@ Partial Public Class frm_Fornecedor
         End Try
     End Sub
 
-    Private Sub txt_CEP_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_CEP_GotFocus(sender As Object, e As EventArgs) Handles txt_CEP.GotFocus
         Try
             ComFocus(Me, txt_CEP, "Número do CEP.", 1)
         Catch ex As Exception
@@ -177,14 +177,14 @@ Partial Public Class frm_Fornecedor
         End Try
     End Sub
 
-    Private Sub txt_CEP_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_CEP_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_CEP.KeyPress
         ' Convert.ToInt32 on a Char gives its code, so '5' is passed as 53. Convert.ToChar turns
         ' the returned code back into the key. A code outside 0 to 65535 throws, and this handler
         ' has no Try block.
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_CEP_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_CEP_LostFocus(sender As Object, e As EventArgs) Handles txt_CEP.LostFocus
         Try
             SemFocus(Me, txt_CEP)
         Catch ex As Exception
@@ -192,7 +192,7 @@ Partial Public Class frm_Fornecedor
         End Try
     End Sub
 
-    Private Sub txt_CEP_Validating(ByVal sender As Object, ByVal e As CancelEventArgs)
+    Private Sub txt_CEP_Validating(ByVal sender As Object, ByVal e As CancelEventArgs) Handles txt_CEP.Validating
         Try
             ' The hyphen is removed before the emptiness test, so a field holding only "-" or
             ' blanks counts as empty.
@@ -260,7 +260,7 @@ Partial Public Class frm_Fornecedor
         End Try
     End Sub
 
-    Private Sub txt_Endereco_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Endereco_GotFocus(sender As Object, e As EventArgs) Handles txt_Endereco.GotFocus
         Try
             ComFocus(Me, txt_Endereco, "Endereço do Fornecedor.")
         Catch ex As Exception
@@ -268,11 +268,11 @@ Partial Public Class frm_Fornecedor
         End Try
     End Sub
 
-    Private Sub txt_Endereco_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Endereco_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Endereco.KeyPress
         e.KeyChar = Letras(e.KeyChar)
     End Sub
 
-    Private Sub txt_Endereco_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Endereco_LostFocus(sender As Object, e As EventArgs) Handles txt_Endereco.LostFocus
         Try
             SemFocus(Me, txt_Endereco)
         Catch ex As Exception
@@ -280,7 +280,7 @@ Partial Public Class frm_Fornecedor
         End Try
     End Sub
 
-    Private Sub txt_Numero_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Numero_GotFocus(sender As Object, e As EventArgs) Handles txt_Numero.GotFocus
         Try
             ComFocus(Me, txt_Numero, "Número do Endereço do Fornecedor.")
         Catch ex As Exception
@@ -288,11 +288,11 @@ Partial Public Class frm_Fornecedor
         End Try
     End Sub
 
-    Private Sub txt_Numero_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Numero_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Numero.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Numero_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Numero_LostFocus(sender As Object, e As EventArgs) Handles txt_Numero.LostFocus
         Try
             SemFocus(Me, txt_Numero)
         Catch ex As Exception
@@ -300,7 +300,7 @@ Partial Public Class frm_Fornecedor
         End Try
     End Sub
 
-    Private Sub txt_CxPostal_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_CxPostal_GotFocus(sender As Object, e As EventArgs) Handles txt_CxPostal.GotFocus
         Try
             ComFocus(Me, txt_CxPostal, "Número da Caixa Postal.")
         Catch ex As Exception
@@ -308,11 +308,11 @@ Partial Public Class frm_Fornecedor
         End Try
     End Sub
 
-    Private Sub txt_CxPostal_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_CxPostal_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_CxPostal.KeyPress
         e.KeyChar = Letras(e.KeyChar)
     End Sub
 
-    Private Sub txt_CxPostal_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_CxPostal_LostFocus(sender As Object, e As EventArgs) Handles txt_CxPostal.LostFocus
         Try
             SemFocus(Me, txt_CxPostal)
         Catch ex As Exception
@@ -320,7 +320,7 @@ Partial Public Class frm_Fornecedor
         End Try
     End Sub
 
-    Private Sub txt_Complemento_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Complemento_GotFocus(sender As Object, e As EventArgs) Handles txt_Complemento.GotFocus
         Try
             ComFocus(Me, txt_Complemento, "Complemento do Endereço.")
         Catch ex As Exception
@@ -328,11 +328,11 @@ Partial Public Class frm_Fornecedor
         End Try
     End Sub
 
-    Private Sub txt_Complemento_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Complemento_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Complemento.KeyPress
         e.KeyChar = Letras(e.KeyChar)
     End Sub
 
-    Private Sub txt_Complemento_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Complemento_LostFocus(sender As Object, e As EventArgs) Handles txt_Complemento.LostFocus
         Try
             SemFocus(Me, txt_Complemento)
         Catch ex As Exception
@@ -340,7 +340,7 @@ Partial Public Class frm_Fornecedor
         End Try
     End Sub
 
-    Private Sub txt_Bairro_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Bairro_GotFocus(sender As Object, e As EventArgs) Handles txt_Bairro.GotFocus
         Try
             ComFocus(Me, txt_Bairro, "Descrição do Bairro.")
         Catch ex As Exception
@@ -348,11 +348,11 @@ Partial Public Class frm_Fornecedor
         End Try
     End Sub
 
-    Private Sub txt_Bairro_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Bairro_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Bairro.KeyPress
         e.KeyChar = Letras(e.KeyChar)
     End Sub
 
-    Private Sub txt_Bairro_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Bairro_LostFocus(sender As Object, e As EventArgs) Handles txt_Bairro.LostFocus
         Try
             SemFocus(Me, txt_Bairro)
         Catch ex As Exception
@@ -440,7 +440,7 @@ Partial Public Class frm_Fornecedor
         End Try
     End Sub
 
-    Private Sub txt_Celular_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Celular_GotFocus(sender As Object, e As EventArgs) Handles txt_Celular.GotFocus
         Try
             ComFocus(Me, txt_Celular, "Número do Celular p/ Contato.")
         Catch ex As Exception
@@ -448,11 +448,11 @@ Partial Public Class frm_Fornecedor
         End Try
     End Sub
 
-    Private Sub txt_Celular_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Celular_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Celular.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Celular_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Celular_LostFocus(sender As Object, e As EventArgs) Handles txt_Celular.LostFocus
         Try
             SemFocus(Me, txt_Celular)
         Catch ex As Exception

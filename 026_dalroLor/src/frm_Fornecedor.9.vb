@@ -12,11 +12,11 @@ Partial Public Class frm_Fornecedor
     ''' No Handles clause, so this and the site LostFocus handler run only if attached with
     ''' AddHandler.
     ''' </summary>
-    Private Sub txt_Site_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Site_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Site.GotFocus
         Try : ComFocus(Me, txt_Site, "Endereço Eletrônico para Contato.", 0) : Catch ex As Exception : Trata_Erros("" & ex.Message & vbCrLf & _
              "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name & "", Name, Nothing) : End Try
     End Sub
-    Private Sub txt_Site_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Site_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Site.LostFocus
         Try : SemFocus(Me, txt_Site, 1) : Catch ex As Exception : Trata_Erros("" & ex.Message & vbCrLf & _
                "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name & "", Name, Nothing) : End Try
     End Sub
@@ -24,11 +24,11 @@ Partial Public Class frm_Fornecedor
     ''' <summary>
     ''' No Handles clause, so the e-mail focus handlers run only if attached with AddHandler.
     ''' </summary>
-    Private Sub txt_Email_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Email_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Email.GotFocus
         Try : ComFocus(Me, txt_Email, "Endereço de Email.", 0) : Catch ex As Exception : Trata_Erros("" & ex.Message & vbCrLf & _
              "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name & "", Name, Nothing) : End Try
     End Sub
-    Private Sub txt_Email_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Email_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Email.LostFocus
         Try : SemFocus(Me, txt_Email, 1) : Catch ex As Exception : Trata_Erros("" & ex.Message & vbCrLf & _
              "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name & "", Name, Nothing) : End Try
     End Sub
@@ -328,7 +328,7 @@ linha:
     ''' No Handles clause, so this runs only if attached with AddHandler. It never sets e.Cancel, so
     ''' focus can leave the field even while the error icon is shown.
     ''' </summary>
-    Private Sub txt_Fantasia_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Fantasia_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Fantasia.Validating
         Try
             ' Whitespace-only counts as empty.
             If Trim(txt_Fantasia.Text) = "" Then

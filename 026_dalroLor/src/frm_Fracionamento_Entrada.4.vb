@@ -454,15 +454,15 @@ Partial Public Class frm_Fracionamento_Entrada
 
 #Region "txt_Produto"
 
-    Private Sub txt_Produto_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Produto_GotFocus(sender As Object, e As EventArgs) Handles txt_Produto.GotFocus
         ComFocus(Me, txt_Produto, "Código do Produto.", 0)
     End Sub
 
-    Private Sub txt_Produto_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Produto_LostFocus(sender As Object, e As EventArgs) Handles txt_Produto.LostFocus
         SemFocus(Me, txt_Produto, 1)
     End Sub
 
-    Private Sub txt_Produto_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Produto_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Produto.KeyPress
         e.KeyChar = Letras(e.KeyChar, True)
     End Sub
 

@@ -1,7 +1,7 @@
 Partial Public Class frm_Fracionamento_Entrada
 	Inherits System.Windows.Forms.Form
 
-	Private Sub txt_Produto_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+	Private Sub txt_Produto_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Produto.Validating
 
 		Try
 
@@ -222,7 +222,7 @@ Partial Public Class frm_Fracionamento_Entrada
 
 	End Sub
 
-	Private Sub btn_Novo_Click(sender As System.Object, e As System.EventArgs)
+	Private Sub btn_Novo_Click(sender As System.Object, e As System.EventArgs) Handles btn_Novo.Click
 
 		Try
 
@@ -236,7 +236,7 @@ Partial Public Class frm_Fracionamento_Entrada
 
 	End Sub
 
-	Private Sub btn_Editar_Click(sender As System.Object, e As System.EventArgs)
+	Private Sub btn_Editar_Click(sender As System.Object, e As System.EventArgs) Handles btn_Editar.Click
 
 		Try
 
@@ -250,7 +250,7 @@ Partial Public Class frm_Fracionamento_Entrada
 
 	End Sub
 
-	Private Sub btn_Imprimir_Click(sender As System.Object, e As System.EventArgs)
+	Private Sub btn_Imprimir_Click(sender As System.Object, e As System.EventArgs) Handles btn_Imprimir.Click
 
 		Try
 
@@ -264,7 +264,7 @@ Partial Public Class frm_Fracionamento_Entrada
 
 	End Sub
 
-	Private Sub btn_Salvar_Click(sender As System.Object, e As System.EventArgs)
+	Private Sub btn_Salvar_Click(sender As System.Object, e As System.EventArgs) Handles btn_Salvar.Click
 
 		Try
 
@@ -278,7 +278,7 @@ Partial Public Class frm_Fracionamento_Entrada
 
 	End Sub
 
-	Private Sub btn_Cancelar_Click(sender As System.Object, e As System.EventArgs)
+	Private Sub btn_Cancelar_Click(sender As System.Object, e As System.EventArgs) Handles btn_Cancelar.Click
 
 		Try
 
@@ -292,7 +292,7 @@ Partial Public Class frm_Fracionamento_Entrada
 
 	End Sub
 
-	Private Sub btn_Ajuda_Click(sender As System.Object, e As System.EventArgs)
+	Private Sub btn_Ajuda_Click(sender As System.Object, e As System.EventArgs) Handles btn_Ajuda.Click
 
 		Try
 
@@ -306,7 +306,7 @@ Partial Public Class frm_Fracionamento_Entrada
 
 	End Sub
 
-	Private Sub btn_Informacao_Click(sender As System.Object, e As System.EventArgs)
+	Private Sub btn_Informacao_Click(sender As System.Object, e As System.EventArgs) Handles btn_Informacao.Click
 
 		Try
 
@@ -320,7 +320,7 @@ Partial Public Class frm_Fracionamento_Entrada
 
 	End Sub
 
-	Private Sub btn_Sair_Click(sender As System.Object, e As System.EventArgs)
+	Private Sub btn_Sair_Click(sender As System.Object, e As System.EventArgs) Handles btn_Sair.Click
 
 		Try
 
@@ -334,19 +334,19 @@ Partial Public Class frm_Fracionamento_Entrada
 
 	End Sub
 
-	Private Sub txt_NrQuantidade_GotFocus(sender As Object, e As System.EventArgs)
+	Private Sub txt_NrQuantidade_GotFocus(sender As Object, e As System.EventArgs) Handles txt_NrQuantidade.GotFocus
 
 		Call ComFocus(Me, txt_NrQuantidade, "Informa a Quantidade.", 0)
 
 	End Sub
 
-	Private Sub txt_NrQuantidade_LostFocus(sender As Object, e As System.EventArgs)
+	Private Sub txt_NrQuantidade_LostFocus(sender As Object, e As System.EventArgs) Handles txt_NrQuantidade.LostFocus
 
 		Call SemFocus(Me, txt_NrQuantidade, 1)
 
 	End Sub
 
-	Private Sub txt_NrQuantidade_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+	Private Sub txt_NrQuantidade_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txt_NrQuantidade.KeyDown
 
 		If e.KeyCode = Keys.F5 Then
 
@@ -358,13 +358,13 @@ Partial Public Class frm_Fracionamento_Entrada
 
 	End Sub
 
-	Private Sub txt_NrQuantidade_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+	Private Sub txt_NrQuantidade_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_NrQuantidade.KeyPress
 
 		e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
 
 	End Sub
 
-	Private Sub txt_NrQuantidade_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+	Private Sub txt_NrQuantidade_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_NrQuantidade.Validating
 
 		Try
 
@@ -390,7 +390,7 @@ Partial Public Class frm_Fracionamento_Entrada
 
 	End Sub
 
-	Private Sub txt_Produto_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+	Private Sub txt_Produto_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txt_Produto.KeyDown
 
 		Try
 
@@ -408,7 +408,7 @@ Partial Public Class frm_Fracionamento_Entrada
 
 	End Sub
 
-	Private Sub dgv_Detalhamento_DoubleClick(sender As Object, e As System.EventArgs)
+	Private Sub dgv_Detalhamento_DoubleClick(sender As Object, e As System.EventArgs) Handles dgv_Detalhamento.DoubleClick
 
 		Try
 
@@ -430,13 +430,13 @@ Partial Public Class frm_Fracionamento_Entrada
 
 	End Sub
 
-	Private Sub txt_Lote_GotFocus(sender As Object, e As System.EventArgs)
+	Private Sub txt_Lote_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Lote.GotFocus
 
 		Call ComFocus(Me, txt_Lote, "Código do Lote.", 0)
 
 	End Sub
 
-	Private Sub txt_Lote_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+	Private Sub txt_Lote_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txt_Lote.KeyDown
 
 		Try
 
@@ -466,19 +466,19 @@ Partial Public Class frm_Fracionamento_Entrada
 
 	End Sub
 
-	Private Sub txt_Lote_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+	Private Sub txt_Lote_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Lote.KeyPress
 
 		e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
 
 	End Sub
 
-	Private Sub txt_Lote_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+	Private Sub txt_Lote_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Lote.LostFocus
 
 		Call SemFocus(Me, txt_Lote, 1)
 
 	End Sub
 
-	Private Sub txt_Lote_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+	Private Sub txt_Lote_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Lote.Validating
 
 		Try
 
@@ -571,25 +571,25 @@ Partial Public Class frm_Fracionamento_Entrada
 
 	End Sub
 
-	Private Sub txt_VlCusto_Unitario_GotFocus(sender As Object, e As System.EventArgs)
+	Private Sub txt_VlCusto_Unitario_GotFocus(sender As Object, e As System.EventArgs) Handles txt_VlCusto_Unitario.GotFocus
 
 		Call ComFocus(Me, txt_VlCusto_Unitario, "Valor do Custo Unitário.", 0)
 
 	End Sub
 
-	Private Sub txt_VlCusto_Unitario_LostFocus(sender As Object, e As System.EventArgs)
+	Private Sub txt_VlCusto_Unitario_LostFocus(sender As Object, e As System.EventArgs) Handles txt_VlCusto_Unitario.LostFocus
 
 		Call SemFocus(Me, txt_VlCusto_Unitario, 1)
 
 	End Sub
 
-	Private Sub txt_VlCusto_Unitario_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+	Private Sub txt_VlCusto_Unitario_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_VlCusto_Unitario.KeyPress
 
 		e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
 
 	End Sub
 
-	Private Sub txt_VlCusto_Unitario_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+	Private Sub txt_VlCusto_Unitario_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_VlCusto_Unitario.Validating
 
 		Try
 
@@ -615,19 +615,19 @@ Partial Public Class frm_Fracionamento_Entrada
 
 	End Sub
 
-	Private Sub txt_VlCustoTotal_GotFocus(sender As Object, e As System.EventArgs)
+	Private Sub txt_VlCustoTotal_GotFocus(sender As Object, e As System.EventArgs) Handles txt_VlCustoTotal.GotFocus
 
 		Call ComFocus(Me, txt_VlCustoTotal, "Valor do Custo Total.", 0)
 
 	End Sub
 
-	Private Sub txt_VlCustoTotal_LostFocus(sender As Object, e As System.EventArgs)
+	Private Sub txt_VlCustoTotal_LostFocus(sender As Object, e As System.EventArgs) Handles txt_VlCustoTotal.LostFocus
 
 		Call SemFocus(Me, txt_VlCustoTotal, 1)
 
 	End Sub
 
-	Private Sub txt_VlCustoTotal_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+	Private Sub txt_VlCustoTotal_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txt_VlCustoTotal.KeyDown
 
 		If Me.txt_Lote.Enabled = False Then
 			If e.KeyCode = Keys.Return Then

@@ -5,13 +5,13 @@ Imports ADODB
 Partial Public Class frm_Fracionamento_Entrada
     Inherits System.Windows.Forms.Form
 
-    Private Sub txt_VlCustoTotal_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_VlCustoTotal_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_VlCustoTotal.KeyPress
         ' NumerosD receives the active control's current text along with the key, so the filter
         ' can take what is already typed into account.
         e.KeyChar = Convert.ToChar(Funcoes.NumerosD(Convert.ToInt32(e.KeyChar), ActiveControl.Text))
     End Sub
 
-    Private Sub txt_VlCustoTotal_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_VlCustoTotal_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_VlCustoTotal.Validating
         Try
 
             ' When the field holds txt_DescCampo, no formatting or checking is done.

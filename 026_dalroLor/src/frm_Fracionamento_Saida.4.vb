@@ -424,19 +424,19 @@ Partial Public Class frm_Fracionamento_Saida
 
     End Sub
 
-    Private Sub txt_Produto_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Produto_GotFocus(sender As Object, e As EventArgs) Handles txt_Produto.GotFocus
 
         ComFocus(Me, Me.txt_Produto, "Código do Produto.", 0)
 
     End Sub
 
-    Private Sub txt_Produto_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Produto_LostFocus(sender As Object, e As EventArgs) Handles txt_Produto.LostFocus
 
         SemFocus(Me, Me.txt_Produto, 1)
 
     End Sub
 
-    Private Sub txt_Produto_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Produto_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Produto.KeyPress
 
         e.KeyChar = Letras(e.KeyChar, True)
 

@@ -18,7 +18,7 @@ Partial Public Class frm_Fracionamento_Saida
         End Try
     End Sub
 
-    Private Sub btn_Novo_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Novo_Click(sender As Object, e As EventArgs) Handles btn_Novo.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Novo) & "}")
         Catch ex As Exception
@@ -26,7 +26,7 @@ Partial Public Class frm_Fracionamento_Saida
         End Try
     End Sub
 
-    Private Sub btn_Editar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Editar_Click(sender As Object, e As EventArgs) Handles btn_Editar.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Editar) & "}")
         Catch ex As Exception
@@ -34,7 +34,7 @@ Partial Public Class frm_Fracionamento_Saida
         End Try
     End Sub
 
-    Private Sub btn_Imprimir_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Imprimir_Click(sender As Object, e As EventArgs) Handles btn_Imprimir.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Imprimir) & "}")
         Catch ex As Exception
@@ -42,7 +42,7 @@ Partial Public Class frm_Fracionamento_Saida
         End Try
     End Sub
 
-    Private Sub btn_Salvar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Salvar_Click(sender As Object, e As EventArgs) Handles btn_Salvar.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Salvar) & "}")
         Catch ex As Exception
@@ -50,7 +50,7 @@ Partial Public Class frm_Fracionamento_Saida
         End Try
     End Sub
 
-    Private Sub btn_Cancelar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Cancelar_Click(sender As Object, e As EventArgs) Handles btn_Cancelar.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Cancelar) & "}")
         Catch ex As Exception
@@ -58,7 +58,7 @@ Partial Public Class frm_Fracionamento_Saida
         End Try
     End Sub
 
-    Private Sub btn_Ajuda_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Ajuda_Click(sender As Object, e As EventArgs) Handles btn_Ajuda.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Ajuda) & "}")
         Catch ex As Exception
@@ -66,7 +66,7 @@ Partial Public Class frm_Fracionamento_Saida
         End Try
     End Sub
 
-    Private Sub btn_Informacao_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Informacao_Click(sender As Object, e As EventArgs) Handles btn_Informacao.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_InfoTab) & "}")
         Catch ex As Exception
@@ -74,7 +74,7 @@ Partial Public Class frm_Fracionamento_Saida
         End Try
     End Sub
 
-    Private Sub btn_Sair_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Sair_Click(sender As Object, e As EventArgs) Handles btn_Sair.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Sair) & "}")
         Catch ex As Exception
@@ -86,19 +86,19 @@ Partial Public Class frm_Fracionamento_Saida
 
 #Region "Início dos Componentes"
 
-    Private Sub txt_NrQuantidade_Apontada_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_NrQuantidade_Apontada_GotFocus(sender As Object, e As EventArgs) Handles txt_NrQuantidade_Apontada.GotFocus
         Call ComFocus(Me, txt_NrQuantidade_Apontada, "Informa a Quantidade.", 0)
     End Sub
 
-    Private Sub txt_NrQuantidade_Apontada_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_NrQuantidade_Apontada_LostFocus(sender As Object, e As EventArgs) Handles txt_NrQuantidade_Apontada.LostFocus
         Call SemFocus(Me, txt_NrQuantidade_Apontada, 1)
     End Sub
 
-    Private Sub txt_NrQuantidade_Apontada_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_NrQuantidade_Apontada_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_NrQuantidade_Apontada.KeyPress
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_Produto_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_Produto_Validating(sender As Object, e As CancelEventArgs) Handles txt_Produto.Validating
         Try
             If txt_Produto.Text = "" Then
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_Produto, "Código do Material é Obrigatório.", ErrorIconAlignment.MiddleLeft)
@@ -231,7 +231,7 @@ Partial Public Class frm_Fracionamento_Saida
         End Try
     End Sub
 
-    Private Sub txt_NrQuantidade_Apontada_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_NrQuantidade_Apontada_Validating(sender As Object, e As CancelEventArgs) Handles txt_NrQuantidade_Apontada.Validating
         Try
             If txt_NrQuantidade_Apontada.Text = txt_DescCampo Then
                 Exit Sub
@@ -246,7 +246,7 @@ Partial Public Class frm_Fracionamento_Saida
         End Try
     End Sub
 
-    Private Sub txt_Produto_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Produto_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Produto.KeyDown
         Try
             If e.KeyCode = Cd_Campo_Pesq Then
                 btn_Produto_Click(sender, e)
@@ -258,7 +258,7 @@ Partial Public Class frm_Fracionamento_Saida
 
 #Region "Itens"
 
-    Private Sub dgv_Detalhamento_DoubleClick(sender As Object, e As EventArgs)
+    Private Sub dgv_Detalhamento_DoubleClick(sender As Object, e As EventArgs) Handles dgv_Detalhamento.DoubleClick
         Try
             If dgv_Detalhamento.RowCount > 0 Then
                 Codigo_Pesquisado = dgv_Detalhamento.CurrentRow.Cells("CD_ITEM").Value
@@ -270,11 +270,11 @@ Partial Public Class frm_Fracionamento_Saida
         End Try
     End Sub
 
-    Private Sub txt_Lote_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Lote_GotFocus(sender As Object, e As EventArgs) Handles txt_Lote.GotFocus
         Call ComFocus(Me, txt_Lote, "Código do Lote.", 0)
     End Sub
 
-    Private Sub txt_Lote_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Lote_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Lote.KeyDown
         Try
             If e.KeyCode = Cd_Campo_Pesq Then
                 btn_Lote_Click(sender, e)
@@ -291,15 +291,15 @@ Partial Public Class frm_Fracionamento_Saida
         End Try
     End Sub
 
-    Private Sub txt_Lote_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Lote_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Lote.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Lote_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Lote_LostFocus(sender As Object, e As EventArgs) Handles txt_Lote.LostFocus
         Call SemFocus(Me, txt_Lote, 1)
     End Sub
 
-    Private Sub txt_Lote_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_Lote_Validating(sender As Object, e As CancelEventArgs) Handles txt_Lote.Validating
         Try
             If txt_Lote.Text = "" Then
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_Lote, "Código do Lote é Obrigatório.", ErrorIconAlignment.MiddleLeft)
@@ -355,26 +355,26 @@ Partial Public Class frm_Fracionamento_Saida
         End Try
     End Sub
 
-    Private Sub txt_NrQuantidade_Apontada_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_NrQuantidade_Apontada_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_NrQuantidade_Apontada.KeyDown
         If e.KeyCode = Keys.F5 Then
             frm_Chamou = Me.Name
             Call Centra_Pesquisa_Sem_Maximizar(frm_Consulta_Estoque_Lotes)
         End If
     End Sub
 
-    Private Sub txt_VlCusto_Unitario_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlCusto_Unitario_GotFocus(sender As Object, e As EventArgs) Handles txt_VlCusto_Unitario.GotFocus
         Call ComFocus(Me, txt_VlCusto_Unitario, "Valor do Custo Unitário.", 0)
     End Sub
 
-    Private Sub txt_VlCusto_Unitario_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlCusto_Unitario_LostFocus(sender As Object, e As EventArgs) Handles txt_VlCusto_Unitario.LostFocus
         Call SemFocus(Me, txt_VlCusto_Unitario, 1)
     End Sub
 
-    Private Sub txt_VlCusto_Unitario_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_VlCusto_Unitario_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_VlCusto_Unitario.KeyPress
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_VlCusto_Unitario_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_VlCusto_Unitario_Validating(sender As Object, e As CancelEventArgs) Handles txt_VlCusto_Unitario.Validating
         Try
             If txt_VlCusto_Unitario.Text = txt_DescCampo Then
                 Exit Sub
@@ -389,15 +389,15 @@ Partial Public Class frm_Fracionamento_Saida
         End Try
     End Sub
 
-    Private Sub txt_VlCustoTotal_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlCustoTotal_GotFocus(sender As Object, e As EventArgs) Handles txt_VlCustoTotal.GotFocus
         Call ComFocus(Me, txt_VlCustoTotal, "Valor do Custo Total.", 0)
     End Sub
 
-    Private Sub txt_VlCustoTotal_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlCustoTotal_LostFocus(sender As Object, e As EventArgs) Handles txt_VlCustoTotal.LostFocus
         Call SemFocus(Me, txt_VlCustoTotal, 1)
     End Sub
 
-    Private Sub txt_VlCustoTotal_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_VlCustoTotal_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_VlCustoTotal.KeyDown
         If Not txt_Lote.Enabled Then
             If e.KeyCode = Keys.Enter Then
                 Call Formata_Campos()
@@ -408,11 +408,11 @@ Partial Public Class frm_Fracionamento_Saida
         End If
     End Sub
 
-    Private Sub txt_VlCustoTotal_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_VlCustoTotal_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_VlCustoTotal.KeyPress
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_VlCustoTotal_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_VlCustoTotal_Validating(sender As Object, e As CancelEventArgs) Handles txt_VlCustoTotal.Validating
         Try
             If txt_VlCustoTotal.Text = txt_DescCampo Then
                 Exit Sub

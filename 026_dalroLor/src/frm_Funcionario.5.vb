@@ -351,7 +351,7 @@ Partial Public Class frm_Funcionario
         End Try
     End Sub
 
-    Private Sub btn_Novo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Novo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Novo.Click
         Try
             ' Each toolbar button sends its shortcut key instead of calling the routine directly.
             ' The mouse and the keyboard then go through the same branch of KeyDown. The key name
@@ -362,7 +362,7 @@ Partial Public Class frm_Funcionario
         End Try
     End Sub
 
-    Private Sub btn_Editar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Editar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Editar.Click
         Try
             System.Windows.Forms.SendKeys.Send("{" + Busca_Descricao_Tecla(Cd_Editar) + "}")
         Catch ex As Exception
@@ -370,7 +370,7 @@ Partial Public Class frm_Funcionario
         End Try
     End Sub
 
-    Private Sub btn_Excluir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Excluir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Excluir.Click
         Try
             System.Windows.Forms.SendKeys.Send("{" + Busca_Descricao_Tecla(Cd_Excluir) + "}")
         Catch ex As Exception
@@ -378,7 +378,7 @@ Partial Public Class frm_Funcionario
         End Try
     End Sub
 
-    Private Sub btn_Pesquisar_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btn_Pesquisar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Pesquisar.Click
         Try
             ' frm_Chamou must be set before the key is sent, because the search started by that
             ' key runs later.
@@ -389,7 +389,7 @@ Partial Public Class frm_Funcionario
         End Try
     End Sub
 
-    Private Sub btn_Imprimir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Imprimir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Imprimir.Click
         Try
             System.Windows.Forms.SendKeys.Send("{" + Busca_Descricao_Tecla(Cd_Imprimir) + "}")
         Catch ex As Exception
@@ -397,7 +397,7 @@ Partial Public Class frm_Funcionario
         End Try
     End Sub
 
-    Private Sub btn_Salvar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Salvar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Salvar.Click
         Try
             System.Windows.Forms.SendKeys.Send("{" + Busca_Descricao_Tecla(Cd_Salvar) + "}")
         Catch ex As Exception
@@ -405,7 +405,7 @@ Partial Public Class frm_Funcionario
         End Try
     End Sub
 
-    Private Sub btn_Cancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Cancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Cancelar.Click
         Try
             System.Windows.Forms.SendKeys.Send("{" + Busca_Descricao_Tecla(Cd_Cancelar) + "}")
         Catch ex As Exception
@@ -413,7 +413,7 @@ Partial Public Class frm_Funcionario
         End Try
     End Sub
 
-    Private Sub btn_Ajuda_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Ajuda_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Ajuda.Click
         Try
             System.Windows.Forms.SendKeys.Send("{" + Busca_Descricao_Tecla(Cd_Ajuda) + "}")
         Catch ex As Exception
@@ -421,7 +421,7 @@ Partial Public Class frm_Funcionario
         End Try
     End Sub
 
-    Private Sub btn_Informacao_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Informacao_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Informacao.Click
         Try
             System.Windows.Forms.SendKeys.Send("{" + Busca_Descricao_Tecla(Cd_InfoTab) + "}")
         Catch ex As Exception
@@ -429,7 +429,7 @@ Partial Public Class frm_Funcionario
         End Try
     End Sub
 
-    Private Sub btn_Sair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Sair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Sair.Click
         Try
             System.Windows.Forms.SendKeys.Send("{" + Busca_Descricao_Tecla(Cd_Sair) + "}")
         Catch ex As Exception
@@ -454,11 +454,11 @@ Partial Public Class frm_Funcionario
         End Try
     End Sub
 
-    Private Sub txt_NrCNPJ_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_NrCNPJ_GotFocus(sender As Object, e As System.EventArgs) Handles txt_NrCNPJ.GotFocus
         ComFocus(Me, txt_NrCNPJ, "Número do CNPJ/CPF.", 0)
     End Sub
 
-    Private Sub txt_NrCNPJ_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_NrCNPJ_LostFocus(sender As Object, e As System.EventArgs) Handles txt_NrCNPJ.LostFocus
         SemFocus(Me, txt_NrCNPJ, 1)
     End Sub
 
@@ -525,16 +525,16 @@ Partial Public Class frm_Funcionario
         End Try
     End Sub
 
-    Private Sub txt_Entidade_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Entidade_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Entidade.GotFocus
         ComFocus(Me, txt_Entidade, "Razão Social do Funcionário.", 0)
     End Sub
 
-    Private Sub txt_Entidade_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs)
+    Private Sub txt_Entidade_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles txt_Entidade.KeyPress
         ' Letras filters each key typed into the name field.
         e.KeyChar = Letras(e.KeyChar, False)
     End Sub
 
-    Private Sub txt_Entidade_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Entidade_LostFocus(sender As Object, e As System.EventArgs) Handles txt_Entidade.LostFocus
         SemFocus(Me, txt_Entidade, 1)
     End Sub
 

@@ -11,7 +11,7 @@ Partial Public Class frm_Funcionario
     ''' Each field has a GotFocus handler that shows its hint through ComFocus and a LostFocus
     ''' handler that calls SemFocus. Several of these pairs carry no Handles clause here.
     ''' </summary>
-    Private Sub txt_Fantasia_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Fantasia_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Fantasia.GotFocus
 
         ComFocus(Me, Me.txt_Fantasia, "Nome Fantasia do Funcionário.", 0)
 
@@ -20,23 +20,23 @@ Partial Public Class frm_Funcionario
     ''' Replacing e.KeyChar changes the character that reaches the box. This is how Letras and
     ''' Numeros filter input without setting e.Handled.
     ''' </summary>
-    Private Sub txt_Fantasia_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Fantasia_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Fantasia.KeyPress
 
         e.KeyChar = Letras(e.KeyChar, False)
 
     End Sub
-    Private Sub txt_Fantasia_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Fantasia_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Fantasia.LostFocus
 
         SemFocus(Me, Me.txt_Fantasia, 1)
 
     End Sub
 
-    Private Sub txt_CEP_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_CEP_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_CEP.GotFocus
 
         ComFocus(Me, Me.txt_CEP, "Número do CEP.", 1)
 
     End Sub
-    Private Sub txt_CEP_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_CEP_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_CEP.KeyPress
 
         ' Numeros works on the character code. The key goes in as its Int32 value and the
         ' result comes back through Convert.ToChar, which throws OverflowException for values
@@ -45,7 +45,7 @@ Partial Public Class frm_Funcionario
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
 
     End Sub
-    Private Sub txt_CEP_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_CEP_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_CEP.LostFocus
 
         SemFocus(Me, Me.txt_CEP, 1)
 
@@ -55,7 +55,7 @@ Partial Public Class frm_Funcionario
     ''' message and stops here. The handler never sets e.Cancel, so focus can still leave the
     ''' field while an error is shown.
     ''' </summary>
-    Private Sub txt_CEP_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_CEP_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_CEP.Validating
 
         Try
             If Trim(Replace(txt_CEP.Text, "-", "")) = "" Then
@@ -131,7 +131,7 @@ Partial Public Class frm_Funcionario
 
     End Sub
 
-    Private Sub txt_Endereco_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Endereco_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Endereco.GotFocus
 
         Try
             ComFocus(Me, Me.txt_Endereco, "Endereço do Funcionário.", 0)
@@ -140,12 +140,12 @@ Partial Public Class frm_Funcionario
         End Try
 
     End Sub
-    Private Sub txt_Endereco_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Endereco_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Endereco.KeyPress
 
         e.KeyChar = Letras(e.KeyChar, False)
 
     End Sub
-    Private Sub txt_Endereco_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Endereco_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Endereco.LostFocus
 
         Try
             SemFocus(Me, Me.txt_Endereco, 1)
@@ -159,23 +159,23 @@ Partial Public Class frm_Funcionario
     ''' Numero, DDD, Telefone, Fax, Celular, CEP and the working hours all go through the same
     ''' Numeros filter.
     ''' </summary>
-    Private Sub txt_Numero_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Numero_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Numero.GotFocus
 
         ComFocus(Me, Me.txt_Numero, "Número do Endereço do Funcionário.", 0)
 
     End Sub
-    Private Sub txt_Numero_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Numero_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Numero.KeyPress
 
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
 
     End Sub
-    Private Sub txt_Numero_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Numero_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Numero.LostFocus
 
         SemFocus(Me, Me.txt_Numero, 1)
 
     End Sub
 
-    Private Sub txt_CxPostal_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_CxPostal_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_CxPostal.GotFocus
 
         Try
             ComFocus(Me, Me.txt_CxPostal, "Número da Caixa Postal.", 0)
@@ -188,12 +188,12 @@ Partial Public Class frm_Funcionario
     ''' The postal box field is filtered with Letras and False, the same as the name and address
     ''' text fields.
     ''' </summary>
-    Private Sub txt_CxPostal_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_CxPostal_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_CxPostal.KeyPress
 
         e.KeyChar = Letras(e.KeyChar, False)
 
     End Sub
-    Private Sub txt_CxPostal_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_CxPostal_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_CxPostal.LostFocus
 
         Try
             SemFocus(Me, Me.txt_CxPostal, 1)
@@ -203,7 +203,7 @@ Partial Public Class frm_Funcionario
 
     End Sub
 
-    Private Sub txt_Complemento_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Complemento_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Complemento.GotFocus
 
         Try
             ComFocus(Me, Me.txt_Complemento, "Complemento do Endereço.", 0)
@@ -212,12 +212,12 @@ Partial Public Class frm_Funcionario
         End Try
 
     End Sub
-    Private Sub txt_Complemento_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Complemento_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Complemento.KeyPress
 
         e.KeyChar = Letras(e.KeyChar, False)
 
     End Sub
-    Private Sub txt_Complemento_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Complemento_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Complemento.LostFocus
 
         Try
             SemFocus(Me, Me.txt_Complemento, 1)
@@ -227,7 +227,7 @@ Partial Public Class frm_Funcionario
 
     End Sub
 
-    Private Sub txt_Bairro_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Bairro_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Bairro.GotFocus
 
         Try
             ComFocus(Me, Me.txt_Bairro, "Descrição do Bairro.", 0)
@@ -236,12 +236,12 @@ Partial Public Class frm_Funcionario
         End Try
 
     End Sub
-    Private Sub txt_Bairro_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Bairro_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Bairro.KeyPress
 
         e.KeyChar = Letras(e.KeyChar, False)
 
     End Sub
-    Private Sub txt_Bairro_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Bairro_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Bairro.LostFocus
 
         Try
             SemFocus(Me, Me.txt_Bairro, 1)
@@ -302,7 +302,7 @@ Partial Public Class frm_Funcionario
 
     End Sub
 
-    Private Sub txt_Fax_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Fax_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Fax.GotFocus
 
         Try
             ComFocus(Me, Me.txt_Fax, "Número do Fone/Fax de Contato.", 0)
@@ -311,12 +311,12 @@ Partial Public Class frm_Funcionario
         End Try
 
     End Sub
-    Private Sub txt_Fax_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Fax_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Fax.KeyPress
 
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
 
     End Sub
-    Private Sub txt_Fax_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Fax_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Fax.LostFocus
 
         Try
             SemFocus(Me, Me.txt_Fax, 1)
@@ -326,7 +326,7 @@ Partial Public Class frm_Funcionario
 
     End Sub
 
-    Private Sub txt_Celular_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Celular_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Celular.GotFocus
 
         Try
             ComFocus(Me, Me.txt_Celular, "Número do Celular p/ Contato.", 0)
@@ -335,12 +335,12 @@ Partial Public Class frm_Funcionario
         End Try
 
     End Sub
-    Private Sub txt_Celular_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Celular_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Celular.KeyPress
 
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
 
     End Sub
-    Private Sub txt_Celular_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Celular_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Celular.LostFocus
 
         Try
             SemFocus(Me, Me.txt_Celular, 1)
@@ -353,7 +353,7 @@ Partial Public Class frm_Funcionario
     ''' <summary>
     ''' Site and Email have no KeyPress filter, so every typed character reaches the box.
     ''' </summary>
-    Private Sub txt_Site_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Site_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Site.GotFocus
 
         Try
             ComFocus(Me, Me.txt_Site, "Endereço Eletrônico para Contato.", 0)
@@ -362,7 +362,7 @@ Partial Public Class frm_Funcionario
         End Try
 
     End Sub
-    Private Sub txt_Site_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Site_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Site.LostFocus
 
         Try
             SemFocus(Me, Me.txt_Site, 1)
@@ -372,7 +372,7 @@ Partial Public Class frm_Funcionario
 
     End Sub
 
-    Private Sub txt_Email_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Email_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Email.GotFocus
 
         Try
             ComFocus(Me, Me.txt_Email, "Endereço de Email.", 0)
@@ -381,7 +381,7 @@ Partial Public Class frm_Funcionario
         End Try
 
     End Sub
-    Private Sub txt_Email_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Email_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Email.LostFocus
 
         Try
             SemFocus(Me, Me.txt_Email, 1)

@@ -673,7 +673,7 @@ Partial Public Class frm_Funcionario
 
     End Sub
 
-    Private Sub txt_Endereco_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txt_Endereco_TextChanged(sender As Object, e As EventArgs) Handles txt_Endereco.TextChanged
         ValidarBotaoBuscarCep()
 
     End Sub

@@ -347,7 +347,7 @@ Partial Public Class frm_Grade_Tributaria_Itens
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub btn_Ajuda_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Ajuda_Click(sender As Object, e As EventArgs) Handles btn_Ajuda.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Ajuda) & "}")
         Catch ex As Exception

@@ -113,7 +113,7 @@ Partial Public Class frm_Historico_Clientes
 
 #Region "   ... ORÇAMENTOS"
 
-    Private Sub dgv_Orcamentos_DoubleClick(sender As Object, e As EventArgs)
+    Private Sub dgv_Orcamentos_DoubleClick(sender As Object, e As EventArgs) Handles dgv_Orcamentos.DoubleClick
         Try
             If Me.dgv_Orcamentos.RowCount > 0 Then
                 Codigo_Pesquisado = Me.dgv_Orcamentos.CurrentRow.Cells(2).Value

@@ -242,7 +242,7 @@ Partial Public Class frm_Historico_Clientes
                                             "DS_TIPO_ORCAMENTO", "CD_TIPO_ORCAMENTO", "", True, False)
     End Sub
 
-    Private Sub txtTipoOrcamento_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txtTipoOrcamento_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtTipoOrcamento.KeyPress
         e.KeyChar = System.Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 

@@ -62,19 +62,19 @@ Partial Public Class frm_Importar_Cupom
         End Try
     End Sub
 
-    Private Sub txt_Entidade_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Entidade_GotFocus(sender As Object, e As EventArgs) Handles txt_Entidade.GotFocus
         Call ComFocus(Me, txt_Entidade, "Código da Entidade.", 1)
     End Sub
 
-    Private Sub txt_Entidade_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Entidade_LostFocus(sender As Object, e As EventArgs) Handles txt_Entidade.LostFocus
         Call SemFocus(Me, txt_Entidade, 1)
     End Sub
 
-    Private Sub txt_Entidade_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Entidade_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Entidade.KeyPress
         e.KeyChar = Convert.ToChar(NumerosP(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Entidade_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Entidade_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Entidade.KeyDown
         Try
             ' The configured search key acts the same as clicking the search button.
             If e.KeyCode = Cd_Campo_Pesq Then
@@ -85,7 +85,7 @@ Partial Public Class frm_Importar_Cupom
         End Try
     End Sub
 
-    Private Sub txt_Entidade_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Entidade_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Entidade.Validating
         Try
             If txt_Entidade.Text = Variaveis.txt_DescCampo Then
                 Exit Sub
@@ -276,19 +276,19 @@ Partial Public Class frm_Importar_Cupom
         End Try
     End Sub
 
-    Private Sub txt_DtInicial_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_DtInicial_GotFocus(sender As Object, e As EventArgs) Handles txt_DtInicial.GotFocus
         Call ComFocus(Me, txt_DtInicial, "Data Inicial.", 0)
     End Sub
 
-    Private Sub txt_DtInicial_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_DtInicial_LostFocus(sender As Object, e As EventArgs) Handles txt_DtInicial.LostFocus
         Call SemFocus(Me, txt_DtInicial, 1)
     End Sub
 
-    Private Sub txt_DtInicial_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_DtInicial_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_DtInicial.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_DtInicial_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_DtInicial_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_DtInicial.Validating
         Try
             If Trim(txt_DtInicial.Text) <> "" Then
                 If Format_Data(txt_DtInicial, txt_DtInicial.Text) = False Then
@@ -312,19 +312,19 @@ Partial Public Class frm_Importar_Cupom
         End Try
     End Sub
 
-    Private Sub txt_DtFinal_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_DtFinal_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DtFinal.GotFocus
         Call ComFocus(Me, txt_DtFinal, "Data Final.", 0)
     End Sub
 
-    Private Sub txt_DtFinal_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_DtFinal_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DtFinal.LostFocus
         Call SemFocus(Me, txt_DtFinal, 1)
     End Sub
 
-    Private Sub txt_DtFinal_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_DtFinal_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_DtFinal.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_DtFinal_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_DtFinal_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_DtFinal.Validating
         Try
             If Trim(txt_DtFinal.Text) <> "" Then
                 If Format_Data(txt_DtFinal, txt_DtFinal.Text) = False Then
@@ -355,21 +355,21 @@ Partial Public Class frm_Importar_Cupom
         End Try
     End Sub
 
-    Private Sub txt_VlInicial_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlInicial_GotFocus(sender As Object, e As EventArgs) Handles txt_VlInicial.GotFocus
         Call ComFocus(Me, txt_VlInicial, "Valor Inicial de Pesquisa.", 0)
     End Sub
 
-    Private Sub txt_VlInicial_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlInicial_LostFocus(sender As Object, e As EventArgs) Handles txt_VlInicial.LostFocus
         Call SemFocus(Me, txt_VlInicial, 1)
     End Sub
 
-    Private Sub txt_VlInicial_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_VlInicial_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_VlInicial.KeyPress
         ' NumerosD receives the text of the focused box, which is this box while it is being typed
         ' in.
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_VlInicial_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_VlInicial_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_VlInicial.Validating
         Try
             ' The final value is overwritten every time the initial value is validated. A final
             ' value typed earlier is lost when the initial box is left again.
@@ -383,19 +383,19 @@ Partial Public Class frm_Importar_Cupom
         End Try
     End Sub
 
-    Private Sub txt_VlFinal_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlFinal_GotFocus(sender As Object, e As EventArgs) Handles txt_VlFinal.GotFocus
         Call ComFocus(Me, txt_VlFinal, "Valor Final de Pesquisa.", 0)
     End Sub
 
-    Private Sub txt_VlFinal_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlFinal_LostFocus(sender As Object, e As EventArgs) Handles txt_VlFinal.LostFocus
         Call SemFocus(Me, txt_VlFinal, 1)
     End Sub
 
-    Private Sub txt_VlFinal_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_VlFinal_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_VlFinal.KeyPress
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_VlFinal_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_VlFinal_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_VlFinal.Validating
         Try
             Formata_Campos()
             ' CDbl compares numbers, not strings. Where the comma is the decimal separator,
@@ -413,27 +413,27 @@ Partial Public Class frm_Importar_Cupom
         End Try
     End Sub
 
-    Private Sub txt_NrDocumento_Inicial_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_NrDocumento_Inicial_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_NrDocumento_Inicial.GotFocus
         Call ComFocus(Me, txt_NrDocumento_Inicial, "Número do Documento Inicial.", 0)
     End Sub
 
-    Private Sub txt_NrDocumento_Inicial_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_NrDocumento_Inicial_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_NrDocumento_Inicial.KeyPress
         e.KeyChar = Convert.ToChar(NumerosP(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_NrDocumento_Inicial_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_NrDocumento_Inicial_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_NrDocumento_Inicial.LostFocus
         Call SemFocus(Me, txt_NrDocumento_Inicial, 1)
     End Sub
 
-    Private Sub txt_NrDocumento_Final_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_NrDocumento_Final_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_NrDocumento_Final.GotFocus
         Call ComFocus(Me, txt_NrDocumento_Final, "Número do Documento Final.", 0)
     End Sub
 
-    Private Sub txt_NrDocumento_Final_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_NrDocumento_Final_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_NrDocumento_Final.KeyPress
         e.KeyChar = Convert.ToChar(NumerosP(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_NrDocumento_Final_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_NrDocumento_Final_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_NrDocumento_Final.LostFocus
         Call SemFocus(Me, txt_NrDocumento_Final, 1)
     End Sub
 
@@ -452,7 +452,7 @@ Partial Public Class frm_Importar_Cupom
         End Try
     End Sub
 
-    Private Sub btn_Pesquisar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Pesquisar_Click(sender As Object, e As EventArgs) Handles btn_Pesquisar.Click
         Try
             ' The click becomes the keystroke named by Busca_Descricao_Tecla(Cd_Pesquisar),
             ' wrapped in braces as SendKeys expects for named keys. The search then runs wherever
@@ -463,7 +463,7 @@ Partial Public Class frm_Importar_Cupom
         End Try
     End Sub
 
-    Private Sub btn_Sair_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Sair_Click(sender As Object, e As EventArgs) Handles btn_Sair.Click
         Try
             ' Leaving the form goes through the configured key in the same way as the search.
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Sair) & "}")
@@ -472,7 +472,7 @@ Partial Public Class frm_Importar_Cupom
         End Try
     End Sub
 
-    Private Sub btn_Limpar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Limpar_Click(sender As Object, e As EventArgs) Handles btn_Limpar.Click
         Try
             Type_Cast(Me)
             Formata_Campos()
@@ -481,7 +481,7 @@ Partial Public Class frm_Importar_Cupom
         End Try
     End Sub
 
-    Private Sub txt_NrDocumento_Inicial_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_NrDocumento_Inicial_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_NrDocumento_Inicial.Validating
         Try
             ' The final number always follows the initial number on leaving it, so a single
             ' document is the default range.

@@ -8,7 +8,7 @@ Partial Public Class frm_Importar_Cupom
     ''' <summary>
     ''' Saves the marks, reloads the grid, totals the marked receipts and then calls Vincular_NF.
     ''' </summary>
-    Private Sub btn_Gerar_Arquivo_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btn_Gerar_Arquivo_Click(sender As System.Object, e As System.EventArgs) Handles btn_Gerar_Arquivo.Click
 
         Try
 
@@ -68,7 +68,7 @@ Partial Public Class frm_Importar_Cupom
 
     End Sub
 
-    Private Sub btn_Todos_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btn_Todos_Click(sender As System.Object, e As System.EventArgs) Handles btn_Todos.Click
 
         Try
 
@@ -99,7 +99,7 @@ Partial Public Class frm_Importar_Cupom
 
     End Sub
 
-    Private Sub btn_Nenhum_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btn_Nenhum_Click(sender As System.Object, e As System.EventArgs) Handles btn_Nenhum.Click
 
         Try
 
@@ -128,20 +128,20 @@ Partial Public Class frm_Importar_Cupom
 
 #Region "Carteiras"
 
-    Private Sub txt_Carteira_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Carteira_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Carteira.GotFocus
         Call ComFocus(Me, Me.txt_Carteira, "Código da Carteira.", 1)
     End Sub
 
-    Private Sub txt_Carteira_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Carteira_LostFocus(sender As Object, e As System.EventArgs) Handles txt_Carteira.LostFocus
         Call SemFocus(Me, Me.txt_Carteira, 1)
     End Sub
 
-    Private Sub txt_Carteira_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Carteira_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Carteira.KeyPress
         ' The character returned by Numeros replaces the typed one.
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Carteira_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Carteira_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txt_Carteira.KeyDown
 
         Try
 
@@ -236,19 +236,19 @@ Partial Public Class frm_Importar_Cupom
 
 #Region "Formas Pagamento"
 
-    Private Sub txt_FrPagto_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_FrPagto_GotFocus(sender As Object, e As System.EventArgs) Handles txt_FrPagto.GotFocus
         Call ComFocus(Me, Me.txt_FrPagto, "Código da Forma de Pagamento.", 1)
     End Sub
 
-    Private Sub txt_FrPagto_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_FrPagto_LostFocus(sender As Object, e As System.EventArgs) Handles txt_FrPagto.LostFocus
         Call SemFocus(Me, Me.txt_FrPagto, 1)
     End Sub
 
-    Private Sub txt_FrPagto_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_FrPagto_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_FrPagto.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_FrPagto_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_FrPagto_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txt_FrPagto.KeyDown
 
         Try
 
@@ -335,19 +335,19 @@ Partial Public Class frm_Importar_Cupom
 
 #Region "Vendedor"
 
-    Private Sub txt_Vendedor_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Vendedor_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Vendedor.GotFocus
         Call ComFocus(Me, Me.txt_Vendedor, "Código do Vendedor.", 0)
     End Sub
 
-    Private Sub txt_Vendedor_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Vendedor_LostFocus(sender As Object, e As System.EventArgs) Handles txt_Vendedor.LostFocus
         Call SemFocus(Me, Me.txt_Vendedor, 1)
     End Sub
 
-    Private Sub txt_Vendedor_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Vendedor_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Vendedor.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Vendedor_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Vendedor_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txt_Vendedor.KeyDown
 
         Try
 
@@ -441,7 +441,7 @@ Partial Public Class frm_Importar_Cupom
 
 #End Region
 
-    Private Sub dgv_Cupom_Importado_CellFormatting(sender As Object, e As System.Windows.Forms.DataGridViewCellFormattingEventArgs)
+    Private Sub dgv_Cupom_Importado_CellFormatting(sender As Object, e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles dgv_Cupom_Importado.CellFormatting
 
         ' Only the displayed value changes; the bound value stays as it is.
         If Me.dgv_Cupom_Importado.Columns(e.ColumnIndex).Name = "NR_DOCUMENTO_NF" Then
@@ -532,7 +532,7 @@ Partial Public Class frm_Importar_Cupom
 
     End Sub
 
-    Private Sub dgv_Cupom_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub dgv_Cupom_Click(sender As System.Object, e As System.EventArgs) Handles dgv_Cupom.Click
 
         ' Selecting a receipt switches the all/none buttons to the receipt grid and loads its
         ' items.
@@ -543,13 +543,13 @@ Partial Public Class frm_Importar_Cupom
 
     End Sub
 
-    Private Sub dgv_Cupom_Importado_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub dgv_Cupom_Importado_Click(sender As System.Object, e As System.EventArgs) Handles dgv_Cupom_Importado.Click
         If Me.dgv_Cupom_Importado.RowCount > 0 Then
             Call Carrega_Grid_Itens_Importados()
         End If
     End Sub
 
-    Private Sub dgv_Cupom_Item_CellEndEdit(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub dgv_Cupom_Item_CellEndEdit(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgv_Cupom_Item.CellEndEdit
 
         ' Reads from CurrentRow, not from the edited cell's row index, and recalculates after an
         ' edit to any column.
@@ -571,12 +571,12 @@ Partial Public Class frm_Importar_Cupom
 
     End Sub
 
-    Private Sub dgv_Cupom_Item_Click(sender As Object, e As System.EventArgs)
+    Private Sub dgv_Cupom_Item_Click(sender As Object, e As System.EventArgs) Handles dgv_Cupom_Item.Click
         ' From here on the all/none buttons act on the item grid.
         Me.Nr_Grid_Selecionada = 1
     End Sub
 
-    Private Sub dgv_Cupom_Item_EditingControlShowing(sender As Object, e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgv_Cupom_Item_EditingControlShowing(sender As Object, e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgv_Cupom_Item.EditingControlShowing
         ' Only column index 12 gets the decimal key filter.
         If CType(sender, DataGridView).CurrentCell.ColumnIndex = 12 Then
             AddHandler e.Control.KeyPress, AddressOf Grid_Numeros_Decimal

@@ -162,7 +162,7 @@ Partial Public Class frm_Importar_NFe
         End Try
     End Sub
 
-    Private Sub txtVendedor_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txtVendedor_Validating(sender As Object, e As CancelEventArgs) Handles txtVendedor.Validating
         Try
             ' Clear any earlier error first, so an empty or valid code removes it.
             Procedures.Provider_Erro(My.Forms.frm_Principal.ErrorProvider, txtVendedor, String.Empty, ErrorIconAlignment.MiddleLeft)
@@ -189,11 +189,11 @@ Partial Public Class frm_Importar_NFe
         End Try
     End Sub
 
-    Private Sub txtVendedor_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txtVendedor_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtVendedor.KeyPress
         e.KeyChar = Convert.ToChar(Funcoes.Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Entidade_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Entidade_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Entidade.KeyDown
         Try
             ' Pressing the key in Variaveis.Cd_Campo_Pesq opens the entity search instead of
             ' typing.
@@ -205,11 +205,11 @@ Partial Public Class frm_Importar_NFe
         End Try
     End Sub
 
-    Private Sub txt_Entidade_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Entidade_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Entidade.KeyPress
         e.KeyChar = Convert.ToChar(Funcoes.NumerosP(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Entidade_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_Entidade_Validating(sender As Object, e As CancelEventArgs) Handles txt_Entidade.Validating
         PesquisaEntidade()
     End Sub
 
@@ -278,11 +278,11 @@ Partial Public Class frm_Importar_NFe
         End Try
     End Sub
 
-    Private Sub txt_Entidade_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txt_Entidade_TextChanged(sender As Object, e As EventArgs) Handles txt_Entidade.TextChanged
         PesquisaEntidade()
     End Sub
 
-    Private Sub txtNumeroDocumento_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txtNumeroDocumento_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtNumeroDocumento.KeyPress
         e.KeyChar = Convert.ToChar(Funcoes.Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 

@@ -343,19 +343,19 @@ Partial Public Class frm_Materiais
         End Try
     End Sub
 
-    Private Sub txt_Quantidade_Selos_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Quantidade_Selos_GotFocus(sender As Object, e As EventArgs) Handles txt_Quantidade_Selos.GotFocus
         Call ComFocus(Me, Me.txt_Quantidade_Selos, "Quantidade de Selos.", 0)
     End Sub
 
-    Private Sub txt_Quantidade_Selos_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Quantidade_Selos_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Quantidade_Selos.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Quantidade_Selos_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Quantidade_Selos_LostFocus(sender As Object, e As EventArgs) Handles txt_Quantidade_Selos.LostFocus
         Call SemFocus(Me, Me.txt_Quantidade_Selos, 1)
     End Sub
 
-    Private Sub txt_Quantidade_Selos_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Quantidade_Selos_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Quantidade_Selos.Validating
         Try
             If Me.txt_Quantidade_Selos.Text = "" OrElse CInt(Me.txt_Quantidade_Selos.Text) < 0 Then
                 Call Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Quantidade_Selos, "Quantidade de Selos Inválida", ErrorIconAlignment.MiddleLeft)

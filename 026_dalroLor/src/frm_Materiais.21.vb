@@ -152,7 +152,7 @@ Partial Public Class frm_Materiais
     Private Sub txtAreaAtendida_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtAreaAtendida.KeyPress
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
-    Private Sub txt_NCM_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txt_NCM_TextChanged(sender As Object, e As EventArgs) Handles txt_NCM.TextChanged
     End Sub
     Private Sub txt_NrLargura_TextChanged(sender As Object, e As EventArgs) Handles txt_NrLargura.TextChanged
     End Sub

@@ -34,7 +34,7 @@ Partial Public Class frm_Materiais_Dados_Adicionais
     ''' They run only if they are attached with AddHandler, unlike the Ziper, limit, weight and
     ''' quantity handlers further down.
     ''' </summary>
-    Private Sub txt_NrAba_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_NrAba_GotFocus(sender As Object, e As EventArgs) Handles txt_NrAba.GotFocus
 
         ' ComFocus gets the help text shown while the box has focus, and SemFocus is the matching
         ' call when focus leaves. Every field on this screen has both, so a new field should get
@@ -43,13 +43,13 @@ Partial Public Class frm_Materiais_Dados_Adicionais
 
     End Sub
 
-    Private Sub txt_NrAba_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_NrAba_LostFocus(sender As Object, e As EventArgs) Handles txt_NrAba.LostFocus
 
         SemFocus(Me, txt_NrAba, 1)
 
     End Sub
 
-    Private Sub txt_NrAba_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_NrAba_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_NrAba.KeyPress
 
         ' The keystroke becomes whatever Letras returns for it. The measure boxes and Ziper use
         ' Letras, while the limit, weight and quantity boxes use NumerosD, so the two groups do
@@ -58,7 +58,7 @@ Partial Public Class frm_Materiais_Dados_Adicionais
 
     End Sub
 
-    Private Sub txt_NrAba_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_NrAba_Validating(sender As Object, e As CancelEventArgs) Handles txt_NrAba.Validating
 
         ' e.Cancel is never set, so focus always moves on, even when Formata_Campos throws. A
         ' failure is only reported through Trata_Erros and the typed value stays as it is.
@@ -79,25 +79,25 @@ Partial Public Class frm_Materiais_Dados_Adicionais
 
     End Sub
 
-    Private Sub txt_NrCostura_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_NrCostura_GotFocus(sender As Object, e As EventArgs) Handles txt_NrCostura.GotFocus
 
         ComFocus(Me, txt_NrCostura, "Medida de Costura.", 0)
 
     End Sub
 
-    Private Sub txt_NrCostura_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_NrCostura_LostFocus(sender As Object, e As EventArgs) Handles txt_NrCostura.LostFocus
 
         SemFocus(Me, txt_NrCostura, 1)
 
     End Sub
 
-    Private Sub txt_NrCostura_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_NrCostura_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_NrCostura.KeyPress
 
         e.KeyChar = Letras(e.KeyChar, False)
 
     End Sub
 
-    Private Sub txt_NrCostura_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_NrCostura_Validating(sender As Object, e As CancelEventArgs) Handles txt_NrCostura.Validating
 
         Try
 
@@ -110,25 +110,25 @@ Partial Public Class frm_Materiais_Dados_Adicionais
 
     End Sub
 
-    Private Sub txt_NrFolha_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_NrFolha_GotFocus(sender As Object, e As EventArgs) Handles txt_NrFolha.GotFocus
 
         ComFocus(Me, txt_NrFolha, "Medida de Faixa.", 0)
 
     End Sub
 
-    Private Sub txt_NrFolha_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_NrFolha_LostFocus(sender As Object, e As EventArgs) Handles txt_NrFolha.LostFocus
 
         SemFocus(Me, txt_NrFolha, 1)
 
     End Sub
 
-    Private Sub txt_NrFolha_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_NrFolha_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_NrFolha.KeyPress
 
         e.KeyChar = Letras(e.KeyChar, False)
 
     End Sub
 
-    Private Sub txt_NrFolha_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_NrFolha_Validating(sender As Object, e As CancelEventArgs) Handles txt_NrFolha.Validating
 
         Try
 
@@ -141,25 +141,25 @@ Partial Public Class frm_Materiais_Dados_Adicionais
 
     End Sub
 
-    Private Sub txt_NrFaixa_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_NrFaixa_GotFocus(sender As Object, e As EventArgs) Handles txt_NrFaixa.GotFocus
 
         ComFocus(Me, txt_NrFaixa, "Medida de Faixa.", 0)
 
     End Sub
 
-    Private Sub txt_NrFaixa_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_NrFaixa_LostFocus(sender As Object, e As EventArgs) Handles txt_NrFaixa.LostFocus
 
         SemFocus(Me, txt_NrFaixa, 1)
 
     End Sub
 
-    Private Sub txt_NrFaixa_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_NrFaixa_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_NrFaixa.KeyPress
 
         e.KeyChar = Letras(e.KeyChar, False)
 
     End Sub
 
-    Private Sub txt_NrFaixa_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_NrFaixa_Validating(sender As Object, e As CancelEventArgs) Handles txt_NrFaixa.Validating
 
         Try
 
@@ -172,25 +172,25 @@ Partial Public Class frm_Materiais_Dados_Adicionais
 
     End Sub
 
-    Private Sub txt_NrSanfona_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_NrSanfona_GotFocus(sender As Object, e As EventArgs) Handles txt_NrSanfona.GotFocus
 
         ComFocus(Me, txt_NrSanfona, "Medida de Sanfona.", 0)
 
     End Sub
 
-    Private Sub txt_NrSanfona_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_NrSanfona_LostFocus(sender As Object, e As EventArgs) Handles txt_NrSanfona.LostFocus
 
         SemFocus(Me, txt_NrSanfona, 1)
 
     End Sub
 
-    Private Sub txt_NrSanfona_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_NrSanfona_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_NrSanfona.KeyPress
 
         e.KeyChar = Letras(e.KeyChar, False)
 
     End Sub
 
-    Private Sub txt_NrSanfona_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_NrSanfona_Validating(sender As Object, e As CancelEventArgs) Handles txt_NrSanfona.Validating
 
         Try
 

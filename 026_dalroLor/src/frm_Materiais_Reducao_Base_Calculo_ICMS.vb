@@ -885,11 +885,11 @@ Public Class frm_Materiais_Reducao_Base_Calculo_ICMS
                         Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub txt_OBS_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_OBS_GotFocus(sender As Object, e As EventArgs) Handles txt_OBS.GotFocus
         ComFocus(Me, txt_OBS, "Observações Gerais.", 0)
     End Sub
 
-    Private Sub txt_OBS_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_OBS_LostFocus(sender As Object, e As EventArgs) Handles txt_OBS.LostFocus
         SemFocus(Me, txt_OBS, 1)
     End Sub
     Private Sub btn_Historico_Alteracoes_Click(sender As Object, e As EventArgs) Handles btn_Historico_Alteracoes.Click

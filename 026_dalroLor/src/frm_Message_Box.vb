@@ -38,7 +38,7 @@ Public Class frm_Message_Box
         Me.Size = New Drawing.Size(494, 156)
     End Sub
 
-    Private Sub frm_Message_Box_Paint(sender As Object, e As System.Windows.Forms.PaintEventArgs)
+    Private Sub frm_Message_Box_Paint(sender As Object, e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
     End Sub
 
     Private Sub btn_Sim_Click(sender As Object, e As System.EventArgs) Handles btn_Ok.Click

@@ -24,7 +24,7 @@ Partial Public Class frm_NFSe_WebServices
     Dim integracaoPE As Boolean
     Dim ambiente As Integer
 
-    Private Sub frm_NFSe_WebServices_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub frm_NFSe_WebServices_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
         Try
 
             Call Enter_Tab(Me, e)
@@ -33,7 +33,7 @@ Partial Public Class frm_NFSe_WebServices
         End Try
     End Sub
 
-    Private Sub btn_Novo_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btn_Novo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Novo.Click
         Try
 
             ' The button does not act itself. It sends the key that Busca_Descricao_Tecla returns
@@ -45,7 +45,7 @@ Partial Public Class frm_NFSe_WebServices
         End Try
     End Sub
 
-    Private Sub btn_Editar_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btn_Editar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Editar.Click
         Try
 
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Editar) & "}")
@@ -54,7 +54,7 @@ Partial Public Class frm_NFSe_WebServices
         End Try
     End Sub
 
-    Private Sub btn_Excluir_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btn_Excluir_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Excluir.Click
         Try
 
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Excluir) & "}")
@@ -84,7 +84,7 @@ Partial Public Class frm_NFSe_WebServices
         End Try
     End Sub
 
-    Private Sub btn_Salvar_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btn_Salvar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Salvar.Click
         Try
 
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Salvar) & "}")
@@ -93,7 +93,7 @@ Partial Public Class frm_NFSe_WebServices
         End Try
     End Sub
 
-    Private Sub btn_Cancelar_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btn_Cancelar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Cancelar.Click
         Try
 
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Cancelar) & "}")
@@ -129,7 +129,7 @@ Partial Public Class frm_NFSe_WebServices
         End Try
     End Sub
 
-    Private Sub frm_NFSe_WebServices_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frm_NFSe_WebServices_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             Call Get_Permissao_Usuario(TbPermissoes, Me)
             Call Dicas_BarraMenu(Me, bar_Menu)
@@ -149,7 +149,7 @@ Partial Public Class frm_NFSe_WebServices
         End Try
     End Sub
 
-    Private Sub frm_NFSe_WebServices_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frm_NFSe_WebServices_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Try
             ' Only users with the X_Alterar permission are asked to save or have their errors
             ' checked. Other users always close without either step.
@@ -194,19 +194,19 @@ Partial Public Class frm_NFSe_WebServices
         End If
     End Sub
 
-    Private Sub txt_Schema_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Schema_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Schema.GotFocus
         Call ComFocus(Me, txt_Schema, "Nome do Arquivo XSD de Validação do XML da NFs-e.", 0)
     End Sub
 
-    Private Sub txt_Schema_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Schema_LostFocus(sender As Object, e As System.EventArgs) Handles txt_Schema.LostFocus
         Call SemFocus(Me, txt_Schema, 1)
     End Sub
 
-    Private Sub txt_Schema_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Schema_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Schema.KeyPress
         e.KeyChar = Letras(e.KeyChar, False)
     End Sub
 
-    Private Sub txt_Schema_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Schema_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Schema.Validating
         Try
             ' Validation runs only when the text differs from txt_DescCampo, so tabbing through an
             ' unchanged field leaves its error icon as it was.
@@ -224,19 +224,19 @@ Partial Public Class frm_NFSe_WebServices
         End Try
     End Sub
 
-    Private Sub txt_Endereco_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Endereco_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Endereco.GotFocus
         Call ComFocus(Me, txt_Endereco, "Informe o Endereço WebService da NFS-e.", 0)
     End Sub
 
-    Private Sub txt_Endereco_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Endereco_LostFocus(sender As Object, e As System.EventArgs) Handles txt_Endereco.LostFocus
         Call SemFocus(Me, txt_Endereco, 1)
     End Sub
 
-    Private Sub txt_Endereco_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Endereco_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Endereco.KeyPress
         e.KeyChar = Letras(e.KeyChar, False)
     End Sub
 
-    Private Sub txt_Endereco_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Endereco_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Endereco.Validating
         Try
             If Not txt_DescCampo = txt_Endereco.Text Then
                 If Trim(txt_Endereco.Text) = "" Then
@@ -251,20 +251,20 @@ Partial Public Class frm_NFSe_WebServices
         End Try
     End Sub
 
-    Private Sub ed_Filial_GotFocus(sender As Object, e As EventArgs)
+    Private Sub ed_Filial_GotFocus(sender As Object, e As EventArgs) Handles ed_Filial.GotFocus
         Call ComFocus(Me, ed_Filial, "Código da Filial.", 1)
     End Sub
 
-    Private Sub ed_Filial_LostFocus(sender As Object, e As EventArgs)
+    Private Sub ed_Filial_LostFocus(sender As Object, e As EventArgs) Handles ed_Filial.LostFocus
         Call SemFocus(Me, ed_Filial, 1)
     End Sub
 
-    Private Sub ed_Filial_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub ed_Filial_KeyPress(sender As Object, e As KeyPressEventArgs) Handles ed_Filial.KeyPress
         ' Numeros works on the character code, hence the conversion to Int32 and back to Char.
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
 
     End Sub
-    Private Sub ed_Filial_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub ed_Filial_KeyDown(sender As Object, e As KeyEventArgs) Handles ed_Filial.KeyDown
         Try
             ' Pressing the Cd_Campo_Pesq key in the field opens the same branch search as the
             ' button.

@@ -416,7 +416,7 @@ Partial Public Class frm_NFSe_WebServices
             Trata_Erros(Erro.Message + vbNewLine + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub frm_NFSe_WebServices_FormClosed(sender As Object, e As FormClosedEventArgs)
+    Private Sub frm_NFSe_WebServices_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
         Try
             ' Both recordsets are closed before release so no open cursor outlives the form.
             If TbNFeConfiguracoes.State = 1 Then TbNFeConfiguracoes.Close()
@@ -430,7 +430,7 @@ Partial Public Class frm_NFSe_WebServices
             Trata_Erros(Erro.Message + vbNewLine + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub frm_NFSe_WebServices_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub frm_NFSe_WebServices_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
         Try
             ' Shortcuts fire only without Shift.
             If e.KeyCode = Cd_Novo And e.Shift = 0 Then 'Novo

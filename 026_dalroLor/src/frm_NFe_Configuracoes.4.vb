@@ -4,7 +4,7 @@ Partial Public Class frm_NFe_Configuracoes
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub frm_NFe_Configuracoes_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frm_NFe_Configuracoes_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         Try
 
             ' State 1 means open; a Recordset is closed only when open, because closing one that
@@ -22,7 +22,7 @@ Partial Public Class frm_NFe_Configuracoes
         End Try
     End Sub
 
-    Private Sub frm_NFe_Configuracoes_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub frm_NFe_Configuracoes_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         Try
 
             ' Shortcuts fire only when Shift is not held.
@@ -84,7 +84,7 @@ Partial Public Class frm_NFe_Configuracoes
         End Try
     End Sub
 
-    Private Sub frm_NFe_Configuracoes_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub frm_NFe_Configuracoes_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
         Try
 
             Enter_Tab(Me, e)
@@ -98,7 +98,7 @@ Partial Public Class frm_NFe_Configuracoes
     ''' Every toolbar button sends its action's shortcut key instead of calling the action, so mouse
     ''' and keyboard both run through the KeyDown handler and its permission and save checks.
     ''' </summary>
-    Private Sub btn_Novo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Novo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Novo.Click
         Try
 
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Novo) & "}")
@@ -108,7 +108,7 @@ Partial Public Class frm_NFe_Configuracoes
         End Try
     End Sub
 
-    Private Sub btn_Editar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Editar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Editar.Click
         Try
 
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Editar) & "}")
@@ -118,7 +118,7 @@ Partial Public Class frm_NFe_Configuracoes
         End Try
     End Sub
 
-    Private Sub btn_Excluir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Excluir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Excluir.Click
         Try
 
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Excluir) & "}")
@@ -128,7 +128,7 @@ Partial Public Class frm_NFe_Configuracoes
         End Try
     End Sub
 
-    Private Sub btn_Pesquisar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Pesquisar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Pesquisar.Click
         Try
             ' Only the toolbar path sets frm_Chamou before the search key is sent; pressing the
             ' key directly leaves its earlier value.
@@ -140,7 +140,7 @@ Partial Public Class frm_NFe_Configuracoes
         End Try
     End Sub
 
-    Private Sub btn_Imprimir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Imprimir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Imprimir.Click
         Try
 
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Imprimir) & "}")
@@ -150,7 +150,7 @@ Partial Public Class frm_NFe_Configuracoes
         End Try
     End Sub
 
-    Private Sub btn_Salvar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Salvar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Salvar.Click
         Try
 
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Salvar) & "}")
@@ -160,7 +160,7 @@ Partial Public Class frm_NFe_Configuracoes
         End Try
     End Sub
 
-    Private Sub btn_Cancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Cancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Cancelar.Click
         Try
 
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Cancelar) & "}")
@@ -170,7 +170,7 @@ Partial Public Class frm_NFe_Configuracoes
         End Try
     End Sub
 
-    Private Sub btn_Ajuda_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Ajuda_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Ajuda.Click
         Try
 
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Ajuda) & "}")
@@ -180,7 +180,7 @@ Partial Public Class frm_NFe_Configuracoes
         End Try
     End Sub
 
-    Private Sub btn_Informacao_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Informacao_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Informacao.Click
         Try
 
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_InfoTab) & "}")
@@ -200,7 +200,7 @@ Partial Public Class frm_NFe_Configuracoes
         End Try
     End Sub
 
-    Private Sub frm_NFe_Configuracoes_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frm_NFe_Configuracoes_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
 
             ' Permissions must be loaded first, because KeyDown and FormClosing read X_ALTERAR
@@ -222,7 +222,7 @@ Partial Public Class frm_NFe_Configuracoes
         End Try
     End Sub
 
-    Private Sub frm_NFe_Configuracoes_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frm_NFe_Configuracoes_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Try
 
             ' Users without X_Alterar close without any prompt or error-marker check.

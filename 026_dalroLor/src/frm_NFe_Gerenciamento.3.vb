@@ -379,22 +379,22 @@ Partial Public Class frm_NFe_Gerenciamento
         End Try
     End Sub
 
-    Private Sub txt_Transportador_GotFocus(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub txt_Transportador_GotFocus(ByVal sender As Object, ByVal e As EventArgs) Handles txt_Transportador.GotFocus
 
         Call Procedures.ComFocus(Me, txt_Transportador, "Código do Transportador.", 1)
 
     End Sub
-    Private Sub txt_Transportador_LostFocus(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub txt_Transportador_LostFocus(ByVal sender As Object, ByVal e As EventArgs) Handles txt_Transportador.LostFocus
 
         Call Procedures.SemFocus(Me, txt_Transportador, 1)
 
     End Sub
-    Private Sub txt_Transportador_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Transportador_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Transportador.KeyPress
 
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
 
     End Sub
-    Private Sub txt_Transportador_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+    Private Sub txt_Transportador_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles txt_Transportador.KeyDown
         Try
 
             If e.KeyCode = Cd_Campo_Pesq Then btn_Transportador_Click(sender, e)
@@ -405,7 +405,7 @@ Partial Public Class frm_NFe_Gerenciamento
 
         End Try
     End Sub
-    Private Sub txt_Transportador_Validating(ByVal sender As Object, ByVal e As CancelEventArgs)
+    Private Sub txt_Transportador_Validating(ByVal sender As Object, ByVal e As CancelEventArgs) Handles txt_Transportador.Validating
         Try
 
             If txt_Transportador.Text = txt_DescCampo Then Exit Sub

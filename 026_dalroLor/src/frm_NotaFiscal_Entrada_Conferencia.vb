@@ -829,7 +829,7 @@ Public Class frm_NotaFiscal_Entrada_Conferencia
     End Sub
 
 
-    Private Sub btn_Imprimir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Imprimir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Imprimir.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Imprimir) & "}")
 

@@ -25,16 +25,16 @@ Partial Public Class frm_NotaFiscal_Entrada_Itens
     End Sub
 
 #Region "ICMS"
-    Private Sub txt_AliquotaICMS_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_AliquotaICMS_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_AliquotaICMS.GotFocus
         ComFocus(Me, txt_AliquotaICMS, "Aliquota de ICMS.", 0)
     End Sub
-    Private Sub txt_AliquotaICMS_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_AliquotaICMS_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_AliquotaICMS.KeyPress
         e.KeyChar = Convert.ToChar(Funcoes.NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
-    Private Sub txt_AliquotaICMS_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_AliquotaICMS_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_AliquotaICMS.LostFocus
         SemFocus(Me, txt_AliquotaICMS, 1)
     End Sub
-    Private Sub txt_AliquotaICMS_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_AliquotaICMS_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_AliquotaICMS.Validating
         Try
             If txt_AliquotaICMS.Text = txt_DescCampo Then
                 Exit Sub
@@ -67,16 +67,16 @@ Partial Public Class frm_NotaFiscal_Entrada_Itens
 
 #End Region
 
-    Private Sub txt_AliquotaIPI_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_AliquotaIPI_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_AliquotaIPI.GotFocus
         ComFocus(Me, txt_AliquotaIPI, "Aliquota de IPI.", 0)
     End Sub
-    Private Sub txt_AliquotaIPI_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_AliquotaIPI_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_AliquotaIPI.KeyPress
         e.KeyChar = Convert.ToChar(Funcoes.NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
-    Private Sub txt_AliquotaIPI_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_AliquotaIPI_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_AliquotaIPI.LostFocus
         SemFocus(Me, txt_AliquotaIPI, 1)
     End Sub
-    Private Sub txt_AliquotaIPI_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_AliquotaIPI_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_AliquotaIPI.Validating
         Try
             If txt_AliquotaIPI.Text = txt_DescCampo Then
                 Exit Sub
@@ -87,16 +87,16 @@ Partial Public Class frm_NotaFiscal_Entrada_Itens
         End Try
     End Sub
 
-    Private Sub txt_PrReducao_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_PrReducao_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_PrReducao.GotFocus
         ComFocus(Me, txt_PrReducao, "Percentual de Redução da Base de Calculo do ICMS.", 0)
     End Sub
-    Private Sub txt_PrReducao_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_PrReducao_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_PrReducao.KeyPress
         e.KeyChar = Convert.ToChar(Funcoes.NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
-    Private Sub txt_PrReducao_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_PrReducao_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_PrReducao.LostFocus
         SemFocus(Me, txt_PrReducao, 1)
     End Sub
-    Private Sub txt_PrReducao_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_PrReducao_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_PrReducao.Validating
         Try
             If txt_PrReducao.Text = txt_DescCampo Then
                 Exit Sub
@@ -137,7 +137,7 @@ Partial Public Class frm_NotaFiscal_Entrada_Itens
         End Try
     End Sub
 
-    Private Sub txt_Produto_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Produto_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_Produto.KeyDown
         Try
             ' The search key held in Variaveis.Cd_Campo_Pesq opens the same lookup as the button.
             If e.KeyCode = Variaveis.Cd_Campo_Pesq Then

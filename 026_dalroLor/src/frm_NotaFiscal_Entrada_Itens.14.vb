@@ -399,7 +399,7 @@ Partial Public Class frm_NotaFiscal_Entrada_Itens
         e.KeyChar = Convert.ToChar(Funcoes.NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_BaseFcpUfDest_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_BaseFcpUfDest_Validating(sender As Object, e As CancelEventArgs) Handles txt_BaseFcpUfDest.Validating
         Try
 
             If txt_BaseFcpUfDest.Text = Variaveis.txt_DescCampo Then Exit Sub
@@ -413,11 +413,11 @@ Partial Public Class frm_NotaFiscal_Entrada_Itens
         End Try
     End Sub
 
-    Private Sub txt_BaseFcpUfDest_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_BaseFcpUfDest_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_BaseFcpUfDest.KeyPress
         e.KeyChar = Convert.ToChar(Funcoes.NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_VlFcpUfDest_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_VlFcpUfDest_Validating(sender As Object, e As CancelEventArgs) Handles txt_VlFcpUfDest.Validating
         Try
 
             If txt_VlFcpUfDest.Text = Variaveis.txt_DescCampo Then Exit Sub
@@ -431,11 +431,11 @@ Partial Public Class frm_NotaFiscal_Entrada_Itens
         End Try
     End Sub
 
-    Private Sub txt_VlFcpUfDest_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_VlFcpUfDest_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_VlFcpUfDest.KeyPress
         e.KeyChar = Convert.ToChar(Funcoes.NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_VlIcmsUfDest_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_VlIcmsUfDest_Validating(sender As Object, e As CancelEventArgs) Handles txt_VlIcmsUfDest.Validating
         Try
 
             If txt_VlIcmsUfDest.Text = Variaveis.txt_DescCampo Then Exit Sub
@@ -449,7 +449,7 @@ Partial Public Class frm_NotaFiscal_Entrada_Itens
         End Try
     End Sub
 
-    Private Sub txt_VlIcmsUfDest_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_VlIcmsUfDest_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_VlIcmsUfDest.KeyPress
         e.KeyChar = Convert.ToChar(Funcoes.NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 

@@ -15,7 +15,7 @@ Imports Mivorio.Empresarial.Entities.Faturamento
 Partial Public Class frm_Notas_Faturamento
     Inherits Form
 
-    Private Sub btn_Salvar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Salvar_Click(sender As Object, e As EventArgs) Handles btn_Salvar.Click
         Try
 
             ' The click is replayed as the configured keystroke, so a mouse click and the keyboard
@@ -27,7 +27,7 @@ Partial Public Class frm_Notas_Faturamento
             Call Trata_Erros(Err.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name)
         End Try
     End Sub
-    Private Sub btn_Cancelar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Cancelar_Click(sender As Object, e As EventArgs) Handles btn_Cancelar.Click
         Try
 
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Cancelar) & "}")
@@ -35,7 +35,7 @@ Partial Public Class frm_Notas_Faturamento
             Call Trata_Erros(Err.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name)
         End Try
     End Sub
-    Private Sub btn_Ajuda_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Ajuda_Click(sender As Object, e As EventArgs) Handles btn_Ajuda.Click
         Try
 
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Ajuda) & "}")
@@ -43,7 +43,7 @@ Partial Public Class frm_Notas_Faturamento
             Call Trata_Erros(Err.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name)
         End Try
     End Sub
-    Private Sub btn_Informacao_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Informacao_Click(sender As Object, e As EventArgs) Handles btn_Informacao.Click
         Try
 
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_InfoTab) & "}")
@@ -51,7 +51,7 @@ Partial Public Class frm_Notas_Faturamento
             Call Trata_Erros(Err.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name)
         End Try
     End Sub
-    Private Sub btn_Sair_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Sair_Click(sender As Object, e As EventArgs) Handles btn_Sair.Click
         Try
 
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Sair) & "}")

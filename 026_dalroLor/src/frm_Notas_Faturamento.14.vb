@@ -19,7 +19,7 @@ Partial Public Class frm_Notas_Faturamento
     ''' Runs when the portfolio code is being left. An invalid code only cancels when the lookup
     ''' finds no row; other failures show an error marker and let focus move on.
     ''' </summary>
-    Private Sub txt_Carteira_Validating(ByVal sender As Object, ByVal e As CancelEventArgs)
+    Private Sub txt_Carteira_Validating(ByVal sender As Object, ByVal e As CancelEventArgs) Handles txt_Carteira.Validating
         Try
             ' The portfolio depends on the customer, so with no numeric customer code the
             ' portfolio text is cleared rather than kept.
@@ -87,7 +87,7 @@ Partial Public Class frm_Notas_Faturamento
         End Try
     End Sub
 
-    Private Sub btn_Carteira_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btn_Carteira_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Carteira.Click
         Try
             If Not IsNumeric(txt_Cliente.Text) Then
                 Provider_Erro(frm_Principal.ErrorProvider, txt_Cliente, "Código do Cliente é Obrigatório.", ErrorIconAlignment.MiddleLeft)
@@ -109,19 +109,19 @@ Partial Public Class frm_Notas_Faturamento
 
 #Region "Forma de Pagamento"
 
-    Private Sub txt_FrPagto_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_FrPagto_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_FrPagto.GotFocus
         ComFocus(Me, txt_FrPagto, "Código da Forma de Pagamento.", 1)
     End Sub
 
-    Private Sub txt_FrPagto_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_FrPagto_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_FrPagto.LostFocus
         SemFocus(Me, txt_FrPagto, 1)
     End Sub
 
-    Private Sub txt_FrPagto_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_FrPagto_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_FrPagto.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_FrPagto_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_FrPagto_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_FrPagto.KeyDown
         Try
             ' The search key opens the same lookup as the button.
             If e.KeyCode = Cd_Campo_Pesq Then
@@ -132,7 +132,7 @@ Partial Public Class frm_Notas_Faturamento
         End Try
     End Sub
 
-    Private Sub txt_FrPagto_Validating(ByVal sender As Object, ByVal e As CancelEventArgs)
+    Private Sub txt_FrPagto_Validating(ByVal sender As Object, ByVal e As CancelEventArgs) Handles txt_FrPagto.Validating
         Try
             If txt_FrPagto.Text = "" Then
                 Provider_Erro(frm_Principal.ErrorProvider, txt_FrPagto, "Código da Forma de Pagamento é Obrigatório.", ErrorIconAlignment.MiddleLeft)
@@ -493,20 +493,20 @@ Partial Public Class frm_Notas_Faturamento
 
 #Region "Outras Despesas"
 
-    Private Sub txt_VlOutras_GotFocus(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub txt_VlOutras_GotFocus(ByVal sender As Object, ByVal e As EventArgs) Handles txt_VlOutras.GotFocus
         ComFocus(Me, txt_VlOutras, "Outros Valores.", 0)
     End Sub
 
-    Private Sub txt_VlOutras_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs)
+    Private Sub txt_VlOutras_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles txt_VlOutras.KeyPress
         e.Handled = Verifica_Itens(False)
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_VlOutras_LostFocus(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub txt_VlOutras_LostFocus(ByVal sender As Object, ByVal e As EventArgs) Handles txt_VlOutras.LostFocus
         SemFocus(Me, txt_VlOutras, 1)
     End Sub
 
-    Private Sub txt_VlOutras_Validating(ByVal sender As Object, ByVal e As CancelEventArgs)
+    Private Sub txt_VlOutras_Validating(ByVal sender As Object, ByVal e As CancelEventArgs) Handles txt_VlOutras.Validating
         Try
             If txt_VlOutras.Text = txt_DescCampo Then
                 Exit Sub
@@ -518,7 +518,7 @@ Partial Public Class frm_Notas_Faturamento
         End Try
     End Sub
 
-    Private Sub txt_VlOutras_TextChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub txt_VlOutras_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txt_VlOutras.TextChanged
         X_Alterou_Valores = True
     End Sub
 
@@ -526,11 +526,11 @@ Partial Public Class frm_Notas_Faturamento
 
 #Region "Valor Desconto"
 
-    Private Sub txt_VlDesconto_GotFocus(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub txt_VlDesconto_GotFocus(ByVal sender As Object, ByVal e As EventArgs) Handles txt_VlDesconto.GotFocus
         ComFocus(Me, txt_VlDesconto, "Valor do Desconto.", 0)
     End Sub
 
-    Private Sub txt_VlDesconto_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs)
+    Private Sub txt_VlDesconto_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles txt_VlDesconto.KeyPress
         ' The discount is checked against the items first; Validar_Desconto_Cabecalho_Item runs
         ' only when that check lets the key through.
         e.Handled = Verifica_Itens(True)
@@ -545,7 +545,7 @@ Partial Public Class frm_Notas_Faturamento
 
     End Sub
 
-    Private Sub txt_VlDesconto_LostFocus(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub txt_VlDesconto_LostFocus(ByVal sender As Object, ByVal e As EventArgs) Handles txt_VlDesconto.LostFocus
         SemFocus(Me, txt_VlDesconto, 1)
     End Sub
 

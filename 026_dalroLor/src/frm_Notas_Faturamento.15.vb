@@ -6,7 +6,7 @@ Imports Mivorio.Empresarial.Design.ViewModels
 Partial Public Class frm_Notas_Faturamento
     Inherits System.Windows.Forms.Form
 
-    Private Sub txt_VlDesconto_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_VlDesconto_Validating(sender As Object, e As CancelEventArgs) Handles txt_VlDesconto.Validating
         Try
             '------------------------------------------------------------------------------------------------------------------------------
             'VERIFICA SE ALGUMA COISA MUDOU
@@ -225,7 +225,7 @@ Partial Public Class frm_Notas_Faturamento
         End Try
     End Function
 
-    Private Sub txt_VlDesconto_TextChanged(sender As Object, e As System.EventArgs)
+    Private Sub txt_VlDesconto_TextChanged(sender As Object, e As System.EventArgs) Handles txt_VlDesconto.TextChanged
         ' Any edit marks the values as changed, even when validation later refuses the discount.
         X_Alterou_Valores = True
     End Sub
@@ -440,15 +440,15 @@ Partial Public Class frm_Notas_Faturamento
         End Try
     End Sub
 
-    Private Sub txt_OBS_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_OBS_GotFocus(sender As Object, e As System.EventArgs) Handles txt_OBS.GotFocus
         Procedures.ComFocus(Me, txt_OBS, "Observações Gerais.", 1)
     End Sub
 
-    Private Sub txt_OBS_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_OBS_LostFocus(sender As Object, e As System.EventArgs) Handles txt_OBS.LostFocus
         Procedures.SemFocus(Me, txt_OBS, 1)
     End Sub
 
-    Private Sub txt_OBS_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_OBS_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_OBS.KeyDown
         Try
             ' The empty branch keeps Ctrl combinations, Ctrl+Enter included, out of the Enter
             ' handling below.

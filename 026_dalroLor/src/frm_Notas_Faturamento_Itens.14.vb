@@ -365,15 +365,15 @@ Partial Public Class frm_Notas_Faturamento_Itens
 
     End Sub
 
-    Private Sub txt_Produto_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Produto_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Produto.GotFocus
         ComFocus(Me, txt_Produto, "Código do Produto.", 0)
     End Sub
 
-    Private Sub txt_Produto_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Produto_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Produto.LostFocus
         SemFocus(Me, txt_Produto, EDatas.Data)
     End Sub
 
-    Private Sub txt_Produto_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Produto_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_Produto.KeyDown
         Try
             If e.KeyCode = Cd_Campo_Pesq Then
                 btn_Produto_Click(sender, e)
@@ -384,7 +384,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
         End Try
     End Sub
 
-    Private Sub txt_Produto_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Produto_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Produto.KeyPress
         e.KeyChar = CChar(Letras(e.KeyChar, Verdadeiro))
     End Sub
 

@@ -4,15 +4,15 @@ Imports Mivorio.Empresarial.DBO
 Partial Public Class frm_Notas_Faturamento_Itens
     Inherits System.Windows.Forms.Form
 
-    Private Sub txt_NrQuantidade_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_NrQuantidade_GotFocus(sender As Object, e As EventArgs) Handles txt_NrQuantidade.GotFocus
         ComFocus(Me, txt_NrQuantidade, "Informa a Quantidade.", 0)
     End Sub
 
-    Private Sub txt_NrQuantidade_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_NrQuantidade_LostFocus(sender As Object, e As EventArgs) Handles txt_NrQuantidade.LostFocus
         SemFocus(Me, txt_NrQuantidade, 1)
     End Sub
 
-    Private Sub txt_NrQuantidade_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_NrQuantidade_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_NrQuantidade.KeyDown
 
         If e.KeyCode = Keys.F5 Then 'F5
             ' The caller is recorded before the lot lookup opens, so the lookup can tell which
@@ -22,7 +22,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
         End If
     End Sub
 
-    Private Sub txt_NrQuantidade_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_NrQuantidade_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_NrQuantidade.KeyPress
         ' Without a numeric product code every keystroke is discarded.
         If Not IsNumeric(txt_Produto.Text) Then
             e.Handled = True
@@ -37,7 +37,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
         End If
     End Sub
 
-    Private Sub txt_NrQuantidade_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_NrQuantidade_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_NrQuantidade.Validating
         Try
             ' When the field still shows the placeholder text, nothing is validated.
             If txt_NrQuantidade.Text = txt_DescCampo Then
@@ -166,19 +166,19 @@ Partial Public Class frm_Notas_Faturamento_Itens
 
     End Sub
 
-    Private Sub txt_AliquotaIPI_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_AliquotaIPI_GotFocus(sender As Object, e As EventArgs) Handles txt_AliquotaIPI.GotFocus
         ComFocus(Me, txt_AliquotaIPI, "Aliquota de IPI.", 0)
     End Sub
 
-    Private Sub txt_AliquotaIPI_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_AliquotaIPI_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_AliquotaIPI.KeyPress
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_AliquotaIPI_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_AliquotaIPI_LostFocus(sender As Object, e As EventArgs) Handles txt_AliquotaIPI.LostFocus
         SemFocus(Me, txt_AliquotaIPI, 1)
     End Sub
 
-    Private Sub txt_AliquotaIPI_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_AliquotaIPI_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_AliquotaIPI.Validating
         Try
             If txt_AliquotaIPI.Text = txt_DescCampo Then
                 Exit Sub
@@ -194,15 +194,15 @@ Partial Public Class frm_Notas_Faturamento_Itens
     End Sub
 
 
-    Private Sub txt_PrReducao_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_PrReducao_GotFocus(sender As Object, e As EventArgs) Handles txt_PrReducao.GotFocus
         ComFocus(Me, txt_PrReducao, "Percentual de Redução da Base de Calculo do ICMS.", 0)
     End Sub
 
-    Private Sub txt_PrReducao_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_PrReducao_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_PrReducao.KeyPress
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_PrReducao_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_PrReducao_LostFocus(sender As Object, e As EventArgs) Handles txt_PrReducao.LostFocus
         Try
 
             SemFocus(Me, txt_PrReducao, 1)
@@ -212,7 +212,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
         End Try
     End Sub
 
-    Private Sub txt_PrReducao_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_PrReducao_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_PrReducao.Validating
         Try
             If txt_PrReducao.Text = txt_DescCampo Then
                 Exit Sub
@@ -228,15 +228,15 @@ Partial Public Class frm_Notas_Faturamento_Itens
         End Try
     End Sub
 
-    Private Sub txt_Vendedor_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Vendedor_GotFocus(sender As Object, e As EventArgs) Handles txt_Vendedor.GotFocus
         ComFocus(Me, txt_Vendedor, "Código do Vendedor.", 0)
     End Sub
 
-    Private Sub txt_Vendedor_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Vendedor_LostFocus(sender As Object, e As EventArgs) Handles txt_Vendedor.LostFocus
         SemFocus(Me, txt_Vendedor, 1)
     End Sub
 
-    Private Sub txt_Vendedor_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Vendedor_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Vendedor.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
     Private Sub txt_Vendedor_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
@@ -369,7 +369,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
         End Try
     End Sub
 
-    Private Sub txt_Vendedor_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Vendedor_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Vendedor.KeyDown
         Try
 
             If e.KeyCode = Cd_Campo_Pesq Then 'F5

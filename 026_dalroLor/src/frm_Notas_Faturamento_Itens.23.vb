@@ -276,7 +276,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
         ed_VlTotal.Text = Format(ed_VlTotal.Text, "Standard")
     End Function
 
-    Private Sub ed_Cliente_TextChanged(sender As Object, e As EventArgs)
+    Private Sub ed_Cliente_TextChanged(sender As Object, e As EventArgs) Handles ed_Cliente.TextChanged
         ' The withholding flags change only when a matching customer is found; otherwise the
         ' previous customer's flags remain.
         If IsNumeric(Me.ed_Cliente.Text) Then

@@ -92,15 +92,15 @@ Sair:
         End Try
     End Sub
 
-    Private Sub txt_Servico_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Servico_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Servico.GotFocus
         ComFocus(Me, txt_Servico, "Código do Serviço.", 0)
     End Sub
 
-    Private Sub txt_Servico_LostFocus(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub txt_Servico_LostFocus(ByVal sender As Object, ByVal e As EventArgs) Handles txt_Servico.LostFocus
         SemFocus(Me, txt_Servico, 1)
     End Sub
 
-    Private Sub txt_Servico_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Servico_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_Servico.KeyDown
         Try
             If e.KeyCode = Cd_Campo_Pesq Then
                 btn_Produto_Click(sender, e)
@@ -111,7 +111,7 @@ Sair:
         End Try
     End Sub
 
-    Private Sub txt_Servico_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Servico_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Servico.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 

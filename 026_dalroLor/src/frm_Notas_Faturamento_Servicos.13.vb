@@ -122,7 +122,7 @@ Partial Public Class frm_Notas_Faturamento_Servicos
 
 #Region " Botoes "
 
-    Private Sub btn_Novo_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Novo_Click(sender As Object, e As EventArgs) Handles btn_Novo.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Novo) & "}")
 
@@ -130,7 +130,7 @@ Partial Public Class frm_Notas_Faturamento_Servicos
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod.Name, Name)
         End Try
     End Sub
-    Private Sub btn_Editar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Editar_Click(sender As Object, e As EventArgs) Handles btn_Editar.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Editar) & "}")
 
@@ -138,7 +138,7 @@ Partial Public Class frm_Notas_Faturamento_Servicos
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod.Name, Name)
         End Try
     End Sub
-    Private Sub btn_Imprimir_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Imprimir_Click(sender As Object, e As EventArgs) Handles btn_Imprimir.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Imprimir) & "}")
 
@@ -146,7 +146,7 @@ Partial Public Class frm_Notas_Faturamento_Servicos
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod.Name, Name)
         End Try
     End Sub
-    Private Sub btn_Salvar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Salvar_Click(sender As Object, e As EventArgs) Handles btn_Salvar.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Salvar) & "}")
 
@@ -154,7 +154,7 @@ Partial Public Class frm_Notas_Faturamento_Servicos
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod.Name, Name)
         End Try
     End Sub
-    Private Sub btn_Cancelar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Cancelar_Click(sender As Object, e As EventArgs) Handles btn_Cancelar.Click
         Try
             Set_Registro_Bloqueado(True, 0, TbNotaFaturamentoCabecalho, Me)
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Cancelar) & "}")
@@ -163,7 +163,7 @@ Partial Public Class frm_Notas_Faturamento_Servicos
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod.Name, Name)
         End Try
     End Sub
-    Private Sub btn_Ajuda_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Ajuda_Click(sender As Object, e As EventArgs) Handles btn_Ajuda.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Ajuda) & "}")
 
@@ -171,7 +171,7 @@ Partial Public Class frm_Notas_Faturamento_Servicos
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod.Name, Name)
         End Try
     End Sub
-    Private Sub btn_Informacao_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Informacao_Click(sender As Object, e As EventArgs) Handles btn_Informacao.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_InfoTab) & "}")
 
@@ -179,7 +179,7 @@ Partial Public Class frm_Notas_Faturamento_Servicos
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod.Name, Name)
         End Try
     End Sub
-    Private Sub btn_Sair_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Sair_Click(sender As Object, e As EventArgs) Handles btn_Sair.Click
         Try
             Set_Registro_Bloqueado(True, 0, TbNotaFaturamentoCabecalho, Me)
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Sair) & "}")
@@ -194,19 +194,19 @@ Partial Public Class frm_Notas_Faturamento_Servicos
 #Region " txt_VlUnitario - Valor Unitário "
 
 
-    Private Sub txt_VlUnitario_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlUnitario_GotFocus(sender As Object, e As EventArgs) Handles txt_VlUnitario.GotFocus
 
         ComFocus(Me, txt_VlUnitario, "Valor Unitário.")
 
     End Sub
 
-    Private Sub txt_VlUnitario_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_VlUnitario_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_VlUnitario.KeyPress
 
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), ActiveControl.Text))
 
     End Sub
 
-    Private Sub txt_VlUnitario_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_VlUnitario_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_VlUnitario.KeyDown
 
         Try
 
@@ -222,7 +222,7 @@ Partial Public Class frm_Notas_Faturamento_Servicos
 
     End Sub
 
-    Private Sub txt_VlUnitario_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlUnitario_LostFocus(sender As Object, e As EventArgs) Handles txt_VlUnitario.LostFocus
 
         SemFocus(Me, txt_VlUnitario)
 
@@ -262,23 +262,23 @@ Partial Public Class frm_Notas_Faturamento_Servicos
 
 #Region " txt_NrQuantidade - Quantidade "
 
-    Private Sub txt_NrQuantidade_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_NrQuantidade_GotFocus(sender As Object, e As EventArgs) Handles txt_NrQuantidade.GotFocus
 
     End Sub
 
-    Private Sub txt_NrQuantidade_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_NrQuantidade_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_NrQuantidade.KeyPress
 
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), ActiveControl.Text))
 
     End Sub
 
-    Private Sub txt_NrQuantidade_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_NrQuantidade_LostFocus(sender As Object, e As EventArgs) Handles txt_NrQuantidade.LostFocus
 
         SemFocus(Me, txt_NrQuantidade)
 
     End Sub
 
-    Private Sub txt_NrQuantidade_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_NrQuantidade_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_NrQuantidade.Validating
 
         Try
 
@@ -523,7 +523,7 @@ Partial Public Class frm_Notas_Faturamento_Servicos
 
 #Region " txt_CME - Codigo da cme"
 
-    Private Sub txt_CME_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_CME_GotFocus(sender As Object, e As EventArgs) Handles txt_CME.GotFocus
 
         ComFocus(Me, txt_CME, "Código da Natureza.")
         If Not IsNumeric(txt_CME.Text) Then
@@ -533,7 +533,7 @@ Partial Public Class frm_Notas_Faturamento_Servicos
     End Sub
 
 
-    Private Sub txt_CME_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_CME_LostFocus(sender As Object, e As EventArgs) Handles txt_CME.LostFocus
 
         SemFocus(Me, txt_CME)
 

@@ -1,10 +1,10 @@
 Partial Public Class frm_Notas_Faturamento_Servicos
     Inherits System.Windows.Forms.Form
-    Private Sub txt_CME_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_CME_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_CME.KeyPress
         ' Numeros decides which character is kept for each keystroke in the nature code.
         e.KeyChar = ChrW(Numeros(AscW(e.KeyChar)))
     End Sub
-    Private Sub txt_CME_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_CME_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txt_CME.KeyDown
         Try
             ' The Cd_Campo_Pesq key opens the same lookup as the button.
             If e.KeyCode = Cd_Campo_Pesq Then

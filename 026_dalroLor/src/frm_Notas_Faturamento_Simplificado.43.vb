@@ -263,7 +263,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
         If e.Shift = True AndAlso e.KeyCode = Keys.Enter Then Me.SelectNextControl(sender, False, True, True, True)
     End Sub
 
-    Private Sub ed_NrProtocoloNFE_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub ed_NrProtocoloNFE_KeyDown(sender As Object, e As KeyEventArgs) Handles ed_NrProtocoloNFE.KeyDown
         e.Handled = True
         If e.KeyCode = Keys.Enter Then Me.SelectNextControl(Me.ActiveControl, True, True, False, True)
         If e.Shift = True AndAlso e.KeyCode = Keys.Enter Then Me.SelectNextControl(sender, False, True, True, True)

@@ -440,7 +440,7 @@ Partial Public Class frm_Orcamentos
     ''' <summary>
     ''' The button replays its shortcut key, so it follows the same guarded path in KeyDown.
     ''' </summary>
-    Private Sub btn_Novo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Novo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Novo.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Novo) & "}")
         Catch ex As Exception
@@ -448,7 +448,7 @@ Partial Public Class frm_Orcamentos
         End Try
     End Sub
 
-    Private Sub btn_Editar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Editar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Editar.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Editar) & "}")
         Catch ex As Exception
@@ -456,7 +456,7 @@ Partial Public Class frm_Orcamentos
         End Try
     End Sub
 
-    Private Sub btn_Excluir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Excluir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Excluir.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Excluir) & "}")
         Catch ex As Exception
@@ -464,7 +464,7 @@ Partial Public Class frm_Orcamentos
         End Try
     End Sub
 
-    Private Sub btn_Pesquisar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Pesquisar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Pesquisar.Click
         Try
             ' This is set before the key is sent, so the search knows which form called it.
             Variaveis.frm_Chamou = Name
@@ -474,7 +474,7 @@ Partial Public Class frm_Orcamentos
         End Try
     End Sub
 
-    Private Sub btn_Salvar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Salvar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Salvar.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Salvar) & "}")
         Catch ex As Exception
@@ -482,7 +482,7 @@ Partial Public Class frm_Orcamentos
         End Try
     End Sub
 
-    Private Sub btn_Cancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Cancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Cancelar.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Cancelar) & "}")
         Catch ex As Exception
@@ -490,7 +490,7 @@ Partial Public Class frm_Orcamentos
         End Try
     End Sub
 
-    Private Sub btn_Ajuda_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Ajuda_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Ajuda.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Ajuda) & "}")
         Catch ex As Exception
@@ -498,7 +498,7 @@ Partial Public Class frm_Orcamentos
         End Try
     End Sub
 
-    Private Sub btn_Informacao_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Informacao_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Informacao.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_InfoTab) & "}")
         Catch ex As Exception

@@ -28,7 +28,7 @@ Partial Public Class frm_Orcamentos
 #End Region
 
 #Region "Procedimentos do Formulário"
-    Private Sub btn_Sair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Sair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Sair.Click
         Try
             ' Sends the configured exit key as a keystroke, so the button and the key go through
             ' the same handling. The braces are the SendKeys syntax for a named key.
@@ -266,19 +266,19 @@ Partial Public Class frm_Orcamentos
 
 #Region "TextBox"
 
-    Private Sub txt_Cliente_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txt_Cliente_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_Cliente.GotFocus
         Call ComFocus(Me, txt_Cliente, "Código do Cliente.", 1)
     End Sub
 
-    Private Sub txt_Cliente_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txt_Cliente_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_Cliente.LostFocus
         Call SemFocus(Me, txt_Cliente, 1)
     End Sub
 
-    Private Sub txt_Cliente_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Cliente_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Cliente.KeyPress
         e.KeyChar = Letras(e.KeyChar, True)
     End Sub
 
-    Private Sub txt_Cliente_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Cliente_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_Cliente.KeyDown
         Try
             ' The lookup key opens the customer search, the same as its button.
             If e.KeyCode = Cd_Campo_Pesq Then

@@ -10,7 +10,7 @@ Imports Mivorio.Empresarial.Repositorio.Cadastros
 Partial Public Class frm_Orcamentos
     Inherits System.Windows.Forms.Form
 
-    Private Sub txt_Cliente_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Cliente_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Cliente.Validating
         Try
             'Atualiza valores Gravados
             If IsNumeric(Variaveis.txt_DescCampo) Then
@@ -223,19 +223,19 @@ Partial Public Class frm_Orcamentos
 
     End Sub
 
-    Private Sub txt_Transportador_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Transportador_GotFocus(sender As Object, e As EventArgs) Handles txt_Transportador.GotFocus
         ComFocus(Me, txt_Transportador, "Código do Transportador.", 1)
     End Sub
 
-    Private Sub txt_Transportador_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Transportador_LostFocus(sender As Object, e As EventArgs) Handles txt_Transportador.LostFocus
         SemFocus(Me, txt_Transportador, 1)
     End Sub
 
-    Private Sub txt_Transportador_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Transportador_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Transportador.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Transportador_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Transportador_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Transportador.Validating
         Try
             'Sai se o Conteudo não Foir Alterado
             If txt_Transportador.Text = Variaveis.txt_DescCampo Then Exit Sub
@@ -318,25 +318,25 @@ Partial Public Class frm_Orcamentos
         End Try
     End Sub
 
-    Private Sub txt_Carteira_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Carteira_GotFocus(sender As Object, e As EventArgs) Handles txt_Carteira.GotFocus
 
         ComFocus(Me, txt_Carteira, "Código da Carteira.", 1)
 
     End Sub
 
-    Private Sub txt_Carteira_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Carteira_LostFocus(sender As Object, e As EventArgs) Handles txt_Carteira.LostFocus
 
         SemFocus(Me, txt_Carteira, 1)
 
     End Sub
 
-    Private Sub txt_Carteira_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Carteira_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Carteira.KeyPress
 
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
 
     End Sub
 
-    Private Sub txt_Carteira_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Carteira_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Carteira.KeyDown
 
         Try
             If e.KeyCode = Variaveis.Cd_Campo_Pesq Then
@@ -458,19 +458,19 @@ Partial Public Class frm_Orcamentos
         End Try
     End Sub
 
-    Private Sub txt_FrPagto_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_FrPagto_GotFocus(sender As Object, e As EventArgs) Handles txt_FrPagto.GotFocus
 
         ComFocus(Me, txt_FrPagto, "Código da Forma de Pagamento.", 1)
 
     End Sub
 
-    Private Sub txt_FrPagto_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_FrPagto_LostFocus(sender As Object, e As EventArgs) Handles txt_FrPagto.LostFocus
 
         SemFocus(Me, txt_FrPagto, 1)
 
     End Sub
 
-    Private Sub txt_FrPagto_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_FrPagto_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_FrPagto.KeyPress
 
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
 

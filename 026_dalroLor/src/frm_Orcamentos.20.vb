@@ -119,15 +119,15 @@ Partial Public Class frm_Orcamentos
 
 #Region " Filial "
 
-    Private Sub ed_Filial_GotFocus(sender As Object, e As EventArgs)
+    Private Sub ed_Filial_GotFocus(sender As Object, e As EventArgs) Handles ed_Filial.GotFocus
         Call ComFocus(Me, ed_Filial, "Código da Filial.", 1)
     End Sub
 
-    Private Sub ed_Filial_LostFocus(sender As Object, e As EventArgs)
+    Private Sub ed_Filial_LostFocus(sender As Object, e As EventArgs) Handles ed_Filial.LostFocus
         Call SemFocus(Me, ed_Filial, 1)
     End Sub
 
-    Private Sub ed_Filial_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub ed_Filial_KeyPress(sender As Object, e As KeyPressEventArgs) Handles ed_Filial.KeyPress
         ' The keystroke is replaced by the character code that Numeros returns for it.
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
@@ -187,19 +187,19 @@ Partial Public Class frm_Orcamentos
 
 #Region " Data Emissao "
 
-    Private Sub txt_DtEmissao_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_DtEmissao_GotFocus(sender As Object, e As EventArgs) Handles txt_DtEmissao.GotFocus
         Call ComFocus(Me, txt_DtEmissao, "Data de Emissão.", 0)
     End Sub
 
-    Private Sub txt_DtEmissao_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_DtEmissao_LostFocus(sender As Object, e As EventArgs) Handles txt_DtEmissao.LostFocus
         Call SemFocus(Me, txt_DtEmissao, 1)
     End Sub
 
-    Private Sub txt_DtEmissao_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_DtEmissao_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_DtEmissao.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_DtEmissao_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_DtEmissao_Validating(sender As Object, e As CancelEventArgs) Handles txt_DtEmissao.Validating
         Try
             If txt_DtEmissao.Text = "" Then
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_DtEmissao, "A Data de Emissão é Obrigatório.", ErrorIconAlignment.MiddleLeft)
@@ -228,19 +228,19 @@ Partial Public Class frm_Orcamentos
 
 #Region " Data Entrega "
 
-    Private Sub txt_DtEntrega_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_DtEntrega_GotFocus(sender As Object, e As EventArgs) Handles txt_DtEntrega.GotFocus
         Call ComFocus(Me, txt_DtEntrega, "Data de Saída.", 0)
     End Sub
 
-    Private Sub txt_DtEntrega_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_DtEntrega_LostFocus(sender As Object, e As EventArgs) Handles txt_DtEntrega.LostFocus
         Call SemFocus(Me, txt_DtEntrega, 1)
     End Sub
 
-    Private Sub txt_DtEntrega_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_DtEntrega_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_DtEntrega.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_DtEntrega_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_DtEntrega_Validating(sender As Object, e As CancelEventArgs) Handles txt_DtEntrega.Validating
         Try
             If txt_DtEntrega.Text = "" Then
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_DtEntrega, "A Data de Entrega é Obrigatório.", ErrorIconAlignment.MiddleLeft)
@@ -291,11 +291,11 @@ Partial Public Class frm_Orcamentos
         End Try
     End Sub
 
-    Private Sub txt_VlFrete_NF_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlFrete_NF_GotFocus(sender As Object, e As EventArgs) Handles txt_VlFrete_NF.GotFocus
         Call ComFocus(Me, txt_VlFrete_NF, "Valor do Frete da Nota Fiscal.", 0)
     End Sub
 
-    Private Sub txt_VlFrete_NF_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_VlFrete_NF_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_VlFrete_NF.KeyPress
         ' When Verifica_Itens returns True, the keystroke is suppressed.
         e.Handled = Verifica_Itens()
         ' NumerosD receives the current text so it can judge the new character against what is
@@ -303,11 +303,11 @@ Partial Public Class frm_Orcamentos
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_VlFrete_NF_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlFrete_NF_LostFocus(sender As Object, e As EventArgs) Handles txt_VlFrete_NF.LostFocus
         Call SemFocus(Me, txt_VlFrete_NF, 1)
     End Sub
 
-    Private Sub txt_VlFrete_NF_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_VlFrete_NF_Validating(sender As Object, e As CancelEventArgs) Handles txt_VlFrete_NF.Validating
         Try
             ' An unchanged value skips reformatting.
             If txt_VlFrete_NF.Text = txt_DescCampo Then Exit Sub
@@ -341,7 +341,7 @@ Partial Public Class frm_Orcamentos
         End Try
     End Sub
 
-    Private Sub txt_FrPagto_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_FrPagto_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_FrPagto.KeyDown
         Try
             ' Cd_Campo_Pesq is the key that opens the same search as the button.
             If Cd_Campo_Pesq = e.KeyCode Then
@@ -352,7 +352,7 @@ Partial Public Class frm_Orcamentos
         End Try
     End Sub
 
-    Private Sub txt_Transportador_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Transportador_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Transportador.KeyDown
         Try
             If Cd_Campo_Pesq = e.KeyCode Then
                 Call btn_Transportador_Click(sender, e)
@@ -472,7 +472,7 @@ Partial Public Class frm_Orcamentos
         End Try
     End Sub
 
-    Private Sub btn_Detalhamento_Servicos_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Detalhamento_Servicos_Click(sender As Object, e As EventArgs) Handles btn_Detalhamento_Servicos.Click
         Try
             If Set_Registro_Bloqueado(True, 1, TbOrcamentos, Me) Then Exit Sub
             If Not IsNumeric(lbl_Cod.Text) Then
@@ -495,15 +495,15 @@ Partial Public Class frm_Orcamentos
         End Try
     End Sub
 
-    Private Sub txt_Atencao_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Atencao_GotFocus(sender As Object, e As EventArgs) Handles txt_Atencao.GotFocus
         Call ComFocus(Me, txt_Atencao, "Atenção à.", 0)
     End Sub
 
-    Private Sub txt_Atencao_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Atencao_LostFocus(sender As Object, e As EventArgs) Handles txt_Atencao.LostFocus
         Call SemFocus(Me, txt_Atencao, 1)
     End Sub
 
-    Private Sub txt_Cliente_Digitado_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Cliente_Digitado_GotFocus(sender As Object, e As EventArgs) Handles txt_Cliente_Digitado.GotFocus
         Call ComFocus(Me, txt_Cliente_Digitado, "Nome do Cliente.", 0)
     End Sub
 End Class

@@ -439,7 +439,7 @@ Partial Public Class frm_Orcamentos
         End Try
     End Sub
 
-    Private Sub ed_Filial_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub ed_Filial_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ed_Filial.KeyDown
         Try
             If e.KeyCode = Cd_Campo_Pesq Then
                 btn_Filial_Click(sender, e)

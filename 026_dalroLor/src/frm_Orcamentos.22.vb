@@ -379,11 +379,11 @@ Partial Public Class frm_Orcamentos
 
     End Sub
 
-    Private Sub btn_ImprimirOrcamento_Click(sender As Object, e As EventArgs)
+    Private Sub btn_ImprimirOrcamento_Click(sender As Object, e As EventArgs) Handles btn_ImprimirOrcamento.Click
         Call Relatorio(0)
     End Sub
 
-    Private Sub btn_Imprimir_DAV_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Imprimir_DAV_Click(sender As Object, e As EventArgs) Handles btn_Imprimir_DAV.Click
 
         ' In PDV mode, the DAV is refused once the document has been printed on the ECF, either
         ' non-fiscal or fiscal. The checks return True to block.
@@ -405,26 +405,26 @@ Partial Public Class frm_Orcamentos
 
     End Sub
 
-    Private Sub txt_Frete_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Frete_GotFocus(sender As Object, e As EventArgs) Handles txt_Frete.GotFocus
 
         Call ComFocus(Me, txt_Frete, "Código do Frete.", 1)
 
     End Sub
 
-    Private Sub txt_Frete_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Frete_LostFocus(sender As Object, e As EventArgs) Handles txt_Frete.LostFocus
 
         Call SemFocus(Me, txt_Frete, 1)
 
     End Sub
 
-    Private Sub txt_Frete_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Frete_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Frete.KeyPress
 
         ' Numeros filters each key. The returned code replaces the typed character.
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
 
     End Sub
 
-    Private Sub txt_Frete_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Frete_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Frete.KeyDown
 
         Try
 

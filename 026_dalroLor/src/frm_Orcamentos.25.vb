@@ -253,19 +253,19 @@ Partial Public Class frm_Orcamentos
     ''' <summary>
     ''' These date handlers have no Handles clause, so they run only if attached with AddHandler.
     ''' </summary>
-    Private Sub txt_DtVencimento_GotFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub txt_DtVencimento_GotFocus(sender As System.Object, e As System.EventArgs) Handles txt_DtVencimento.GotFocus
         ComFocus(Me, txt_DtVencimento, "Data de Vencimento.", 0)
     End Sub
 
-    Private Sub txt_DtVencimento_LostFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub txt_DtVencimento_LostFocus(sender As System.Object, e As System.EventArgs) Handles txt_DtVencimento.LostFocus
         SemFocus(Me, txt_DtVencimento, 1)
     End Sub
 
-    Private Sub txt_DtVencimento_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_DtVencimento_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_DtVencimento.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_DtVencimento_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_DtVencimento_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_DtVencimento.Validating
         Try
             ' Função para Validar Formato de Data Digitada.
             If Trim(txt_DtVencimento.Text) <> "" Then

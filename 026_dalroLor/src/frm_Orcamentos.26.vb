@@ -12,7 +12,7 @@ Partial Public Class frm_Orcamentos
 #Region "Eventos"
 
 #Region "Botao Rastreamento"
-    Private Sub btn_Rastreamento_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btn_Rastreamento_Click(sender As System.Object, e As System.EventArgs) Handles btn_Rastreamento.Click
 
         Try
             ' Without a numeric quote code nothing is traced, and every query below receives a
@@ -202,13 +202,13 @@ Partial Public Class frm_Orcamentos
 #End Region
 
 #Region "Imprimir Romaneio em PDF"
-    Private Sub btn_Imprimir_Romaneio_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Imprimir_Romaneio_Click(sender As Object, e As EventArgs) Handles btn_Imprimir_Romaneio.Click
         Call Relatorio(5)
     End Sub
 #End Region
 
 #Region "Abrir Ordem de Serviço"
-    Private Sub btn_Abrir_Ordem_Servico_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btn_Abrir_Ordem_Servico_Click(sender As System.Object, e As System.EventArgs) Handles btn_Abrir_Ordem_Servico.Click
         Try
             If Not IsNumeric(lbl_Cod.Text) Then Exit Sub
 
@@ -271,20 +271,20 @@ Partial Public Class frm_Orcamentos
 #End Region
 
 #Region "Txt_Obra"
-    Private Sub txt_Obra_GotFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub txt_Obra_GotFocus(sender As System.Object, e As System.EventArgs) Handles txt_Obra.GotFocus
         Call ComFocus(Me, txt_Obra, "Código do Obra.", 1)
     End Sub
 
-    Private Sub txt_Obra_LostFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub txt_Obra_LostFocus(sender As System.Object, e As System.EventArgs) Handles txt_Obra.LostFocus
         Call SemFocus(Me, txt_Obra, 1)
     End Sub
 
-    Private Sub txt_Obra_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Obra_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Obra.KeyPress
         ' The typed character is replaced by whatever Numeros returns for its code.
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Obra_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Obra_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles txt_Obra.KeyDown
         Try
             ' The search key set in Cd_Campo_Pesq opens the worksite search, the same as the
             ' button.
@@ -294,7 +294,7 @@ Partial Public Class frm_Orcamentos
         End Try
     End Sub
 
-    Private Sub txt_Obra_Validating(sender As System.Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Obra_Validating(sender As System.Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Obra.Validating
         Try
             If txt_Obra.Text = txt_DescCampo Then Exit Sub
 
@@ -362,7 +362,7 @@ Try_Again_Obras:
 #End Region
 
 #Region "Botão Ultimo Preço Referencia"
-    Private Sub btn_Detalhamento_Atualizar_Valor_Unitario_Custo_Medio_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btn_Detalhamento_Atualizar_Valor_Unitario_Custo_Medio_Click(sender As System.Object, e As System.EventArgs) Handles btn_Detalhamento_Atualizar_Valor_Unitario_Custo_Medio.Click
         ' The price refresh runs only when Set_Registro_Bloqueado returns False for the current
         ' quote record.
         If Set_Registro_Bloqueado(True, 1, TbOrcamentos, Me) = True Then Exit Sub
@@ -371,7 +371,7 @@ Try_Again_Obras:
 #End Region
 
 #Region "Botão Atualizar Valor do Produto Em Exibicao"
-    Private Sub btn_Detalhamento_Atualizar_Valor_Unitario_Valor_Venda_Cad_Produto_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btn_Detalhamento_Atualizar_Valor_Unitario_Valor_Venda_Cad_Produto_Click(sender As System.Object, e As System.EventArgs) Handles btn_Detalhamento_Atualizar_Valor_Unitario_Valor_Venda_Cad_Produto.Click
         ' Same guard as the average-cost button: nothing is refreshed when Set_Registro_Bloqueado
         ' returns True.
         If Set_Registro_Bloqueado(True, 1, TbOrcamentos, Me) = True Then Exit Sub
@@ -382,7 +382,7 @@ Try_Again_Obras:
 #End Region
 
 #Region "Botão Últimos Lançamentos"
-    Private Sub btn_Importar_Lancamentos_Anteriores_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btn_Importar_Lancamentos_Anteriores_Click(sender As System.Object, e As System.EventArgs) Handles btn_Importar_Lancamentos_Anteriores.Click
         frm_Nome = Me.Name
         ' The code is reset to 0 so that a value above 0 can only come from the import dialog. The
         ' check right after the call relies on that value being set by the time the call returns.
@@ -396,7 +396,7 @@ Try_Again_Obras:
 #End Region
 
 #Region "Botão Áudios e Imagens"
-    Private Sub btn_Importar_Doc_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btn_Importar_Doc_Click(sender As System.Object, e As System.EventArgs) Handles btn_Importar_Doc.Click
 
         ' Attachments can be opened only for a quote that already has a numeric code. frm_Chamou
         ' tells the attachment screen which form called it.
@@ -412,19 +412,19 @@ Try_Again_Obras:
 #End Region
 
 #Region "Txt_Contato"
-    Private Sub txt_Contato_GotFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub txt_Contato_GotFocus(sender As System.Object, e As System.EventArgs) Handles txt_Contato.GotFocus
         Call ComFocus(Me, txt_Contato, "Código do Contato.", 1)
     End Sub
 
-    Private Sub txt_Contato_LostFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub txt_Contato_LostFocus(sender As System.Object, e As System.EventArgs) Handles txt_Contato.LostFocus
         Call SemFocus(Me, txt_Contato, 1)
     End Sub
 
-    Private Sub txt_Contato_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Contato_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Contato.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Contato_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Contato_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles txt_Contato.KeyDown
         Try
             ' The search key set in Cd_Campo_Pesq opens the contact search, the same as the
             ' button.
@@ -434,7 +434,7 @@ Try_Again_Obras:
         End Try
     End Sub
 
-    Private Sub txt_Contato_Validating(sender As System.Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Contato_Validating(sender As System.Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Contato.Validating
         Try
             If txt_Contato.Text = txt_DescCampo Then Exit Sub
 

@@ -30,17 +30,17 @@ Partial Public Class frm_Orcamentos
 #End Region
 
 #Region "Valida Moeda"
-    Private Sub txt_Moeda_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txt_Moeda_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_Moeda.GotFocus
         ComFocus(Me, txt_Moeda, "Código da Moeda.")
     End Sub
-    Private Sub txt_Moeda_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txt_Moeda_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_Moeda.LostFocus
         SemFocus(Me, txt_Moeda, 1)
     End Sub
     ''' <summary>
     ''' The key in Cd_Campo_Pesq opens the same search as the button. The KeyEventArgs is passed
     ''' on as the click's EventArgs.
     ''' </summary>
-    Private Sub txt_Moeda_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Moeda_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_Moeda.KeyDown
         Try
             If e.KeyCode = Cd_Campo_Pesq Then
                 btn_Moeda_Click(sender, e)
@@ -52,7 +52,7 @@ Partial Public Class frm_Orcamentos
     ''' <summary>
     ''' The typed character is replaced by whatever Numeros returns for its character code.
     ''' </summary>
-    Private Sub txt_Moeda_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Moeda_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Moeda.KeyPress
         e.KeyChar = ChrW(Numeros(AscW(e.KeyChar)))
     End Sub
     ''' <summary>

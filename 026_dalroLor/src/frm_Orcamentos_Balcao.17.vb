@@ -36,7 +36,7 @@ Partial Public Class frm_Orcamentos_Balcao
     ''' Runs every setup step inside one Try, so the first failure skips everything after it,
     ''' including Novo(0), and the form still opens with whatever was set before the error.
     ''' </summary>
-    Private Sub frm_Orcamentos_Balcao_Load(sender As Object, e As EventArgs)
+    Private Sub frm_Orcamentos_Balcao_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim TABINDEX As New TabOrderManager(Me)
         Try
 

@@ -271,7 +271,7 @@ Partial Public Class frm_Orcamentos_Balcao
     End Sub
 
 
-    Private Sub frm_Orcamentos_Balcao_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frm_Orcamentos_Balcao_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Try
 
             ' The minimum only applies when there are items and no release has already been
@@ -364,16 +364,16 @@ Partial Public Class frm_Orcamentos_Balcao
     End Sub
 
 
-    Private Sub txt_DtEmissao_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_DtEmissao_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DtEmissao.GotFocus
         ComFocus(Me, txt_DtEmissao, "Data de Emissão.", 0)
     End Sub
-    Private Sub txt_DtEmissao_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_DtEmissao_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DtEmissao.LostFocus
         SemFocus(Me, txt_DtEmissao, 1)
     End Sub
-    Private Sub txt_DtEmissao_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_DtEmissao_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_DtEmissao.KeyPress
         e.KeyChar = (Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar))))
     End Sub
-    Private Sub txt_DtEmissao_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_DtEmissao_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_DtEmissao.Validating
         Try
             If txt_DtEmissao.Text = "" Then
                 Provider_Erro(frm_Principal.ErrorProvider, txt_DtEmissao, "A Data de Emissão é Obrigatório.", ErrorIconAlignment.MiddleLeft)
@@ -418,7 +418,7 @@ Partial Public Class frm_Orcamentos_Balcao
         End Try
     End Sub
 
-    Private Sub txt_OBS_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_OBS_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_OBS.GotFocus
         ComFocus(Me, txt_OBS, "Observações Gerais.", 0)
     End Sub
 

@@ -2,7 +2,7 @@ Partial Public Class frm_Orcamentos_Balcao
     Inherits System.Windows.Forms.Form
 
 #Region "... Observações ..."
-    Private Sub txt_OBS_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_OBS_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_OBS.KeyDown
         Try
             ' This test comes before the KeyCode test, so any Ctrl combination with Enter skips
             ' the save path.
@@ -73,7 +73,7 @@ Partial Public Class frm_Orcamentos_Balcao
         End Try
     End Sub
 
-    Private Sub txt_OBS_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_OBS_LostFocus(sender As Object, e As EventArgs) Handles txt_OBS.LostFocus
         Call SemFocus(Me, txt_OBS, 1)
     End Sub
 #End Region

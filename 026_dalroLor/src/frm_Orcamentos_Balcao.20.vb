@@ -175,18 +175,18 @@ TENTAR_NOVAMENTE_01:
 
 #Region "Tratamento dos Digitos"
 
-    Private Sub txt_VlOutras_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_VlOutras_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_VlOutras.KeyPress
         ' Verifica_Itens decides whether the keystroke is swallowed before the character filter
         ' runs.
         e.Handled = Verifica_Itens()
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_VlOutras_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txt_VlOutras_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_VlOutras.LostFocus
         Call SemFocus(Me, txt_VlOutras, 1)
     End Sub
 
-    Private Sub txt_VlOutras_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_VlOutras_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_VlOutras.Validating
         Try
             If txt_VlOutras.Text = Variaveis.txt_DescCampo Then
 
@@ -198,11 +198,11 @@ TENTAR_NOVAMENTE_01:
         End Try
     End Sub
 
-    Private Sub txt_VlUnitario_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txt_VlUnitario_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_VlUnitario.GotFocus
         Call ComFocus(Me, txt_VlUnitario, "Valor Unitário.", 0)
     End Sub
 
-    Private Sub txt_VlUnitario_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_VlUnitario_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_VlUnitario.KeyDown
         ' The checks below stop the save only while X_Permitir_Desconto_Item is True. If any of
         ' the extra item fields is showing, Enter returns without saving so those fields can be
         ' filled first.
@@ -247,7 +247,7 @@ TENTAR_NOVAMENTE_01:
         End If
     End Sub
 
-    Private Sub txt_VlUnitario_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_VlUnitario_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_VlUnitario.KeyPress
         ' Without a numeric product code, the keystroke is swallowed. KeyChar is still passed
         ' through NumerosD.
         If IsNumeric(txt_Produto.Text) = False Then
@@ -256,7 +256,7 @@ TENTAR_NOVAMENTE_01:
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_VlUnitario_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txt_VlUnitario_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_VlUnitario.LostFocus
         Call SemFocus(Me, txt_VlUnitario, 1)
     End Sub
 
@@ -265,7 +265,7 @@ TENTAR_NOVAMENTE_01:
         ed_VlTotal.Text = CalcularValorTotalMetragem(If(txt_Produto.Text = "", 0, txt_Produto.Text), MetroQuadradoCalculado, txt_NrQuantidade.Text, txt_VlUnitario.Text)
     End Function
 
-    Private Sub txt_VlUnitario_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_VlUnitario_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_VlUnitario.Validating
         Try
             ' A non-numeric value in txt_DescCampo skips all recalculation. An unchanged unit
             ' price also skips the total and minimum-price checks.
@@ -357,11 +357,11 @@ TENTAR_NOVAMENTE_01:
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Function
-    Private Sub txt_NrQuantidade_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txt_NrQuantidade_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_NrQuantidade.GotFocus
         Call ComFocus(Me, txt_NrQuantidade, "Informa a Quantidade.", 0)
     End Sub
 
-    Private Sub txt_NrQuantidade_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_NrQuantidade_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_NrQuantidade.KeyDown
         Try
             ' While the product has an error and still shows the text it had on entry, focus goes
             ' back to the product field.
@@ -409,7 +409,7 @@ TENTAR_NOVAMENTE_01:
         End Try
     End Sub
 
-    Private Sub txt_NrQuantidade_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_NrQuantidade_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_NrQuantidade.KeyPress
         If IsNumeric(txt_Produto.Text) = False Then
             e.Handled = True
         End If
@@ -422,7 +422,7 @@ TENTAR_NOVAMENTE_01:
         End If
     End Sub
 
-    Private Sub txt_NrQuantidade_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txt_NrQuantidade_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_NrQuantidade.LostFocus
         Call SemFocus(Me, txt_NrQuantidade, 1)
     End Sub
 

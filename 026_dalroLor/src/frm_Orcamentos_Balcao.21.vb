@@ -14,7 +14,7 @@ Partial Public Class frm_Orcamentos_Balcao
     Inherits System.Windows.Forms.Form
 
 #Region "Controle de Campos"
-    Private Sub txt_NrQuantidade_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_NrQuantidade_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_NrQuantidade.Validating
         Try
             ' When the product field has an error and still shows the placeholder text, focus goes
             ' back to it and nothing below is recalculated.
@@ -106,15 +106,15 @@ Partial Public Class frm_Orcamentos_Balcao
         End Try
     End Sub
 
-    Private Sub txt_Produto_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Produto_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Produto.GotFocus
         Call ComFocus(Me, txt_Produto, "Código do Produto.", 0)
     End Sub
 
-    Private Sub txt_Produto_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Produto_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Produto.LostFocus
         Call SemFocus(Me, txt_Produto, 1)
     End Sub
 
-    Private Sub txt_Produto_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Produto_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_Produto.KeyDown
         Try
             ' The search key opens the product lookup instead of typing.
             If e.KeyCode = Cd_Campo_Pesq Then
@@ -125,7 +125,7 @@ Partial Public Class frm_Orcamentos_Balcao
         End Try
     End Sub
 
-    Private Sub txt_Produto_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Produto_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Produto.KeyPress
         e.KeyChar = Letras(e.KeyChar, True)
     End Sub
 

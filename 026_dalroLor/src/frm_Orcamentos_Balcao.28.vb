@@ -284,7 +284,7 @@ Partial Public Class frm_Orcamentos_Balcao
     ''' The whole form is disabled while the invoice is generated. It is enabled again only when
     ''' Gera_Nota_Venda returns normally.
     ''' </summary>
-    Private Sub btn_Nota_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Nota_Click(sender As Object, e As EventArgs) Handles btn_Nota.Click
         DesabilitarInteracao(Me)
         Gera_Nota_Venda()
         HabilitarInteracao(Me)
@@ -311,7 +311,7 @@ Partial Public Class frm_Orcamentos_Balcao
         Next
     End Sub
 
-    Private Sub btn_Gerar_Ordem_Servico_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Gerar_Ordem_Servico_Click(sender As Object, e As EventArgs) Handles btn_Gerar_Ordem_Servico.Click
         Gerar_Ordem_Servico()
     End Sub
 

@@ -34,7 +34,7 @@ Partial Public Class frm_Orcamentos_Balcao
 
 #Region " Áreas de Desenvolvimento Específico "
 
-    Private Sub btn_Historico_Alteracoes_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btn_Historico_Alteracoes_Click(sender As System.Object, e As System.EventArgs) Handles btn_Historico_Alteracoes.Click
         If IsNumeric(lbl_Cod.Text) Then
             Variaveis.frm_Nome = Me.Name
             Call Centra_Pesquisa(frm_PesqLog_Alteracoes, "", False, False)
@@ -352,19 +352,19 @@ Partial Public Class frm_Orcamentos_Balcao
 
     End Sub
 
-    Private Sub txt_Codigo_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Codigo_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Codigo.GotFocus
         Call ComFocus(Me, txt_Codigo, "Código para Pesquisar.", 0)
     End Sub
 
-    Private Sub txt_Codigo_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Codigo_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Codigo.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Codigo_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Codigo_LostFocus(sender As Object, e As System.EventArgs) Handles txt_Codigo.LostFocus
         Call SemFocus(Me, txt_Codigo, 1)
     End Sub
 
-    Private Sub txt_Codigo_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_Codigo_Validating(sender As Object, e As CancelEventArgs) Handles txt_Codigo.Validating
 
         Try
 
@@ -479,7 +479,7 @@ Partial Public Class frm_Orcamentos_Balcao
         End Try
     End Sub
 
-    Private Sub txt_Motivo_VlUnitario_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Motivo_VlUnitario_GotFocus(sender As Object, e As EventArgs) Handles txt_Motivo_VlUnitario.GotFocus
         Call ComFocus(Me, txt_Motivo_VlUnitario, "Motivo Valor Unitário Abaixo Valor Mínimo Permitido", 0)
     End Sub
 

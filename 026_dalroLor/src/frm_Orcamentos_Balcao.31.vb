@@ -246,7 +246,7 @@ Partial Public Class frm_Orcamentos_Balcao
 
         Return Filial_Origem_Transferência
     End Function
-    Private Sub btn_Solicitacao_Transferencia_Produtos_Sem_Estoque_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Solicitacao_Transferencia_Produtos_Sem_Estoque_Click(sender As Object, e As EventArgs) Handles btn_Solicitacao_Transferencia_Produtos_Sem_Estoque.Click
         Gerar_Solicitacao_Transferencia(False, False)
     End Sub
 
@@ -254,11 +254,11 @@ Partial Public Class frm_Orcamentos_Balcao
         Gerar_Solicitacao_Transferencia(True, False)
     End Sub
 
-    Private Sub btn_Solicitacao_Transferencia_Produtos_Diferenca_Estoque_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Solicitacao_Transferencia_Produtos_Diferenca_Estoque_Click(sender As Object, e As EventArgs) Handles btn_Solicitacao_Transferencia_Produtos_Diferenca_Estoque.Click
         Gerar_Solicitacao_Transferencia(True, True)
     End Sub
 
-    Private Sub btn_Atualiza_Status_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Atualiza_Status_Click(sender As Object, e As EventArgs) Handles btn_Atualiza_Status.Click
         Try
             If Not IsNumeric(lbl_Cod.Text) Then Exit Sub
 

@@ -24,7 +24,7 @@ Imports OrcamentoItem = Mivorio.Empresarial.Dominio.Entidades.OrcamentoItem
 Partial Public Class frm_Orcamentos_Balcao
     Inherits System.Windows.Forms.Form
 
-    Private Sub btn_Voltar_Status_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Voltar_Status_Click(sender As Object, e As EventArgs) Handles btn_Voltar_Status.Click
         Try
             If IsNumeric(lbl_Cod.Text) = False Then Exit Sub
 
@@ -400,7 +400,7 @@ Partial Public Class frm_Orcamentos_Balcao
         End Try
     End Sub
 
-    Private Sub btn_Detalhamento_Atualizar_Valor_Unitario_Custo_Medio_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Detalhamento_Atualizar_Valor_Unitario_Custo_Medio_Click(sender As Object, e As EventArgs) Handles btn_Detalhamento_Atualizar_Valor_Unitario_Custo_Medio.Click
         If Procedures.Set_Registro_Bloqueado(True, 1, TbCabecalho, Me) = True Then Exit Sub
 
         If X_PDV = True And Variaveis.X_Atende_Perfil_Requisitos_PAFECF_Por_Estado = True Then
@@ -411,7 +411,7 @@ Partial Public Class frm_Orcamentos_Balcao
         Atualizar_Valor_Unitario_Com_Base_Custo_Medio()
     End Sub
 
-    Private Sub btn_Detalhamento_Atualizar_Valor_Unitario_Valor_Venda_Cad_Produto_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Detalhamento_Atualizar_Valor_Unitario_Valor_Venda_Cad_Produto_Click(sender As Object, e As EventArgs) Handles btn_Detalhamento_Atualizar_Valor_Unitario_Valor_Venda_Cad_Produto.Click
         If Procedures.Set_Registro_Bloqueado(True, 1, TbCabecalho, Me) = True Then Exit Sub
 
         If X_PDV = True And Variaveis.X_Atende_Perfil_Requisitos_PAFECF_Por_Estado = True Then

@@ -14,7 +14,7 @@ Partial Public Class frm_Orcamentos_Balcao
 
 #Region "Botões de Atalho ao menu"
 
-    Private Sub btn_CancelaNF_Click(sender As Object, e As EventArgs)
+    Private Sub btn_CancelaNF_Click(sender As Object, e As EventArgs) Handles btn_CancelaNF.Click
         Try
 
             If Not IsNumeric(lbl_Cod.Text) Then Exit Sub
@@ -301,7 +301,7 @@ Partial Public Class frm_Orcamentos_Balcao
         End Try
     End Function
 
-    Private Sub btn_Finalizar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Finalizar_Click(sender As Object, e As EventArgs) Handles btn_Finalizar.Click
         Try
 
             If Not IsNumeric(lbl_Cod.Text) Then Exit Sub

@@ -3,7 +3,7 @@ Imports ADODB
 Partial Public Class frm_Orcamentos_Balcao
     Inherits System.Windows.Forms.Form
 
-    Private Sub btn_Rastreamento_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Rastreamento_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Rastreamento.Click
         Try
             ' Every query below concatenates lbl_Cod.Text, so a non-numeric value would make them
             ' malformed.
@@ -151,7 +151,7 @@ Partial Public Class frm_Orcamentos_Balcao
         End Try
     End Sub
 
-    Private Sub btn_Consulta_Estoque_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Consulta_Estoque_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Consulta_Estoque.Click
         Try
             ' The "_Estoque" suffix tells this call apart from the other lookups on this screen
             ' that also set frm_Nome.
@@ -168,7 +168,7 @@ Partial Public Class frm_Orcamentos_Balcao
         End Try
     End Sub
 
-    Private Sub btn_Atualizar_Observacoes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Atualizar_Observacoes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Atualizar_Observacoes.Click
         Try
             If Not IsNumeric(lbl_Cod.Text) Then Exit Sub
             frm_Nome = Me.Name
@@ -178,7 +178,7 @@ Partial Public Class frm_Orcamentos_Balcao
         End Try
     End Sub
 
-    Private Sub btn_Atualizar_Observacoes_Item_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btn_Atualizar_Observacoes_Item_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Atualizar_Observacoes_Item.Click
         Try
             If Not IsNumeric(lbl_ID.Text) Then Exit Sub
             ' This uses the same notes form as the quote-level button. The "_Item" suffix and the
@@ -190,12 +190,12 @@ Partial Public Class frm_Orcamentos_Balcao
         End Try
     End Sub
 
-    Private Sub btn_Imprimir_Romaneio_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Imprimir_Romaneio_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Imprimir_Romaneio.Click
         ' Report 5 is the packing list, and report 6 below is the commission report.
         Relatorio(5)
     End Sub
 
-    Private Sub btn_Abrir_Ordem_Servico_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Abrir_Ordem_Servico_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Abrir_Ordem_Servico.Click
         Try
             If Not IsNumeric(lbl_Cod.Text) Then Exit Sub
             ' This depends on TbCabecalho holding the loaded quote header. Nothing opens when the
@@ -239,11 +239,11 @@ Partial Public Class frm_Orcamentos_Balcao
         End Try
     End Sub
 
-    Private Sub txt_Tipo_Embalagem_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Tipo_Embalagem_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Tipo_Embalagem.GotFocus
         ComFocus(Me, txt_Tipo_Embalagem, "Código do Tipo de Embalagem.", 0)
     End Sub
 
-    Private Sub txt_Tipo_Embalagem_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Tipo_Embalagem_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_Tipo_Embalagem.KeyDown
         Try
             ' Cd_Campo_Pesq is the lookup key; it opens the same search as the button.
             If e.KeyCode = Cd_Campo_Pesq Then
@@ -280,16 +280,16 @@ Partial Public Class frm_Orcamentos_Balcao
         End Try
     End Sub
 
-    Private Sub txt_Tipo_Embalagem_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Tipo_Embalagem_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Tipo_Embalagem.KeyPress
         ' Every keystroke passes through Numeros before it reaches the box.
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Tipo_Embalagem_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Tipo_Embalagem_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Tipo_Embalagem.LostFocus
         SemFocus(Me, txt_Tipo_Embalagem, 1)
     End Sub
 
-    Private Sub txt_Tipo_Embalagem_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Tipo_Embalagem_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Tipo_Embalagem.Validating
         Try
             ' Text equal to txt_DescCampo is skipped and not looked up.
             If txt_Tipo_Embalagem.Text = txt_DescCampo Then Exit Sub
@@ -336,11 +336,11 @@ Partial Public Class frm_Orcamentos_Balcao
         End Try
     End Sub
 
-    Private Sub btn_Imprimir_PreVisualizar_Comissoes_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btn_Imprimir_PreVisualizar_Comissoes_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Imprimir_PreVisualizar_Comissoes.Click
         Relatorio(6)
     End Sub
 
-    Private Sub btn_Importar_Lancamentos_Anteriores_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btn_Importar_Lancamentos_Anteriores_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Importar_Lancamentos_Anteriores.Click
         frm_Nome = Me.Name
         ' Reset to 0 so the quote reloads only when the import screen leaves a positive code
         ' behind.
@@ -349,15 +349,15 @@ Partial Public Class frm_Orcamentos_Balcao
         If Codigo_Pesquisado > 0 Then Localizar()
     End Sub
 
-    Private Sub txt_Atencao_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Atencao_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Atencao.GotFocus
         ComFocus(Me, txt_Atencao, "Atenção à.", 0)
     End Sub
 
-    Private Sub txt_Atencao_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Atencao_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Atencao.LostFocus
         SemFocus(Me, txt_Atencao, 1)
     End Sub
 
-    Private Sub btn_Importar_Doc_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btn_Importar_Doc_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Importar_Doc.Click
         If Not IsNumeric(lbl_Cod.Text) Then Exit Sub
         frm_Chamou = Me.Name
         Centra_Pesquisa_Sem_Maximizar(My.Forms.frm_Importar_Arquivos)

@@ -181,7 +181,7 @@ Partial Public Class frm_Orcamentos_Balcao
     End Sub
 
     '*** EVENTOS DE BOTÕES DO DETALHAMENTO DO ORÇAMENTO ***
-    Private Sub btn_Detalhamento_Atualizar_Valor_Custo_Item_Selecionado_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Detalhamento_Atualizar_Valor_Custo_Item_Selecionado_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Detalhamento_Atualizar_Valor_Custo_Item_Selecionado.Click
 
         Try
 
@@ -213,7 +213,7 @@ Partial Public Class frm_Orcamentos_Balcao
         End Try
 
     End Sub
-    Private Sub lkb_Produto_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+    Private Sub lkb_Produto_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lkb_Produto.LinkClicked
 
         frm_Nome = "CHAMOU_CADASTRO"
         frm_Chamou = Me.Name
@@ -358,7 +358,7 @@ Partial Public Class frm_Orcamentos_Balcao
     End Sub
 
     '*** EVENTOS DE BOTÕES CONSULTA DE ESTOQUE DOS PRODUTOS ***
-    Private Sub btn_Consulta_Estoque_Produtos_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Consulta_Estoque_Produtos_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Consulta_Estoque_Produtos.Click
 
         Try
 

@@ -490,7 +490,7 @@ Partial Public Class frm_Orcamentos_Balcao
 
     End Sub
 
-    Private Sub btn_Historico_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Historico_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Historico.Click
 
         Try
 
@@ -516,18 +516,18 @@ Partial Public Class frm_Orcamentos_Balcao
 #End Region
 
 #Region " TXT_TABELA_PRECO_ "
-    Private Sub txt_Tabela_Preco_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Tabela_Preco_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Tabela_Preco.GotFocus
 
         ComFocus(Me, txt_Tabela_Preco, "Código da Tabela de Preços.", 1)
 
     End Sub
-    Private Sub txt_Tabela_Preco_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Tabela_Preco_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Tabela_Preco.LostFocus
 
         SemFocus(Me, txt_Tabela_Preco, 1)
 
     End Sub
 
-    Private Sub txt_Tabela_Preco_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Tabela_Preco_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_Tabela_Preco.KeyDown
 
         Try
 
@@ -545,13 +545,13 @@ Partial Public Class frm_Orcamentos_Balcao
         End Try
 
     End Sub
-    Private Sub txt_Tabela_Preco_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Tabela_Preco_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Tabela_Preco.KeyPress
 
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
 
     End Sub
 
-    Private Sub txt_Tabela_Preco_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Tabela_Preco_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Tabela_Preco.Validating
 
         Try
 

@@ -99,7 +99,7 @@ Partial Public Class frm_Orcamentos_Balcao
         CentraMDIFilho(frm_Principal, frm_Obras, 0)
     End Sub
 
-    Private Sub btn_Excluir_Item_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Excluir_Item_Click(sender As Object, e As EventArgs) Handles btn_Excluir_Item.Click
         Try
             ' Deletion goes through the form's configured delete key, so the keyboard handler does
             ' the work. SendKeys targets whichever window is active.
@@ -114,7 +114,7 @@ Partial Public Class frm_Orcamentos_Balcao
     ''' The checks run in this order: linked invoice, linked fiscal receipt, printed DAV (PDV only),
     ''' merged quote. Any match leaves before the multi-item deletion dialog opens.
     ''' </summary>
-    Private Sub btn_Excluir_Multiplos_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub btn_Excluir_Multiplos_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btn_Excluir_Multiplos.Click
 
         Try
 
@@ -273,7 +273,7 @@ Partial Public Class frm_Orcamentos_Balcao
     End Sub
 #End Region
 
-    Private Sub txt_VlOutras_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_VlOutras_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_VlOutras.GotFocus
         ComFocus(Me, txt_VlOutras, "Outros Valores.", 0)
     End Sub
 

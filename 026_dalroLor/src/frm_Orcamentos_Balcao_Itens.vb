@@ -21,7 +21,7 @@ Partial Public Class frm_Orcamentos_Balcao
     ''' field is hidden, and the commission field is not both visible and enabled. Otherwise every
     ''' key is ignored here.
     ''' </summary>
-    Private Sub txt_Motivo_VlUnitario_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Motivo_VlUnitario_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Motivo_VlUnitario.KeyDown
         If txt_Tipo_Embalagem.Enabled = True Then
             Exit Sub
         End If
@@ -89,11 +89,11 @@ Partial Public Class frm_Orcamentos_Balcao
         End Try
     End Sub
 
-    Private Sub txt_Motivo_VlUnitario_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Motivo_VlUnitario_LostFocus(sender As Object, e As EventArgs) Handles txt_Motivo_VlUnitario.LostFocus
         Call SemFocus(Me, txt_Motivo_VlUnitario, 1)
     End Sub
 
-    Private Sub txt_Motivo_VlUnitario_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_Motivo_VlUnitario_Validating(sender As Object, e As CancelEventArgs) Handles txt_Motivo_VlUnitario.Validating
         ' Text equal to Variaveis.txt_DescCampo skips validation entirely. An empty reason only
         ' shows the error icon; e.Cancel is never set, so focus can still leave the field.
         If txt_Motivo_VlUnitario.Text <> Variaveis.txt_DescCampo Then
@@ -108,11 +108,11 @@ Partial Public Class frm_Orcamentos_Balcao
 #End Region
 
 #Region "   Caixas para Grid "
-    Private Sub btn_Copiar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Copiar_Click(sender As Object, e As EventArgs) Handles btn_Copiar.Click
         Call Copiar_Registro()
     End Sub
 
-    Private Sub btn_ImprimirPedido_Click(sender As Object, e As EventArgs)
+    Private Sub btn_ImprimirPedido_Click(sender As Object, e As EventArgs) Handles btn_ImprimirPedido.Click
         Try
             ' Printing goes through the form's key handling for Cd_Imprimir rather than a direct
             ' call. The key name is wrapped in braces, as SendKeys expects for named keys.
@@ -122,31 +122,31 @@ Partial Public Class frm_Orcamentos_Balcao
         End Try
     End Sub
 
-    Private Sub btn_ImprimirPedido_Modelo2_Click(sender As Object, e As EventArgs)
+    Private Sub btn_ImprimirPedido_Modelo2_Click(sender As Object, e As EventArgs) Handles btn_ImprimirPedido_Modelo2.Click
         ' The layout argument does not follow the button name: Modelo2 passes 1, Modelo3 passes 2,
         ' and Modelo4 passes 4.
         Call Relatorio(1)
     End Sub
 
-    Private Sub btn_ImprimirPedido_Modelo3_Click(sender As Object, e As EventArgs)
+    Private Sub btn_ImprimirPedido_Modelo3_Click(sender As Object, e As EventArgs) Handles btn_ImprimirPedido_Modelo3.Click
         Call Relatorio(2)
     End Sub
 #End Region
 
 #Region "   Impostos"
-    Private Sub txt_Impostos_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Impostos_GotFocus(sender As Object, e As EventArgs) Handles txt_Impostos.GotFocus
         Call ComFocus(Me, txt_Impostos, "Descrição dos Impostos do Orçamento.", 0)
     End Sub
 
-    Private Sub txt_Impostos_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Impostos_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Impostos.KeyPress
         e.KeyChar = Letras(e.KeyChar, False)
     End Sub
 
-    Private Sub txt_Impostos_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Impostos_LostFocus(sender As Object, e As EventArgs) Handles txt_Impostos.LostFocus
         Call SemFocus(Me, txt_Impostos, 1)
     End Sub
 
-    Private Sub txt_Impostos_Validating(ByVal sender As Object, ByVal e As CancelEventArgs)
+    Private Sub txt_Impostos_Validating(ByVal sender As Object, ByVal e As CancelEventArgs) Handles txt_Impostos.Validating
         Try
             ' An empty tax description only shows the error icon and does not cancel validation.
             If txt_Impostos.Text <> Variaveis.txt_DescCampo Then
@@ -163,7 +163,7 @@ Partial Public Class frm_Orcamentos_Balcao
 #End Region
 
 #Region "   Validade"
-    Private Sub txt_Validade_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Validade_GotFocus(sender As Object, e As EventArgs) Handles txt_Validade.GotFocus
         Try
             Call ComFocus(Me, txt_Validade, "Prazo de Validade do Orçamento.", 0)
         Catch ex As Exception
@@ -171,11 +171,11 @@ Partial Public Class frm_Orcamentos_Balcao
         End Try
     End Sub
 
-    Private Sub txt_Validade_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Validade_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Validade.KeyPress
         e.KeyChar = Letras(e.KeyChar, False)
     End Sub
 
-    Private Sub txt_Validade_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Validade_LostFocus(sender As Object, e As EventArgs) Handles txt_Validade.LostFocus
         Try
             Call SemFocus(Me, txt_Validade, 1)
         Catch ex As Exception
@@ -183,7 +183,7 @@ Partial Public Class frm_Orcamentos_Balcao
         End Try
     End Sub
 
-    Private Sub txt_Validade_Validating(ByVal sender As Object, ByVal e As CancelEventArgs)
+    Private Sub txt_Validade_Validating(ByVal sender As Object, ByVal e As CancelEventArgs) Handles txt_Validade.Validating
         Try
             ' An empty validity period only shows the error icon and does not cancel validation.
             If txt_Validade.Text <> Variaveis.txt_DescCampo Then
@@ -200,11 +200,11 @@ Partial Public Class frm_Orcamentos_Balcao
 #End Region
 
 #Region "   Imprimir DAV"
-    Private Sub btn_ImprimirPedido_Modelo4_Click(sender As Object, e As EventArgs)
+    Private Sub btn_ImprimirPedido_Modelo4_Click(sender As Object, e As EventArgs) Handles btn_ImprimirPedido_Modelo4.Click
         Call Relatorio(4)
     End Sub
 
-    Private Sub btn_Imprimir_DAV_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Imprimir_DAV_Click(sender As Object, e As EventArgs) Handles btn_Imprimir_DAV.Click
         If X_PDV = True Then
             If X_Atende_Perfil_Requisitos_PAFECF_Por_Estado = True Then
                 ' ################### CONSISTÊNCIA PARA DOCUMENTO IMPRESSO NÃO FISCAL NÃO PODER SER EDITADO OU EXCLUÍDO #################

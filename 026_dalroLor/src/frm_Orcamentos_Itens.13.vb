@@ -70,20 +70,20 @@ Partial Public Class frm_Orcamentos_Itens
         End Try
     End Sub
 
-    Private Sub txt_Produto_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Produto_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Produto.GotFocus
         ComFocus(Me, txt_Produto, "Código do Produto.", 0)
     End Sub
-    Private Sub txt_Produto_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Produto_LostFocus(sender As Object, e As System.EventArgs) Handles txt_Produto.LostFocus
         SemFocus(Me, txt_Produto, 1)
     End Sub
-    Private Sub txt_Produto_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Produto_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txt_Produto.KeyDown
         Try
             If e.KeyCode = Cd_Campo_Pesq Then btn_Produto_Click(sender, e)
         Catch ex As Exception
             Procedures.Trata_Erros(ex.Message & ControlChars.NewLine & "Natureza do Evento: " & Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub txt_Produto_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Produto_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Produto.KeyPress
         e.KeyChar = Funcoes.Letras(e.KeyChar, True)
     End Sub
 #End Region

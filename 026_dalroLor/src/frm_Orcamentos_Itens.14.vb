@@ -3,7 +3,7 @@ Partial Public Class frm_Orcamentos_Itens
 
 #Region "Leaves"
 
-    Private Sub txt_Produto_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Produto_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Produto.Validating
         Try
 
             Dim RecProduto As ADODB.Recordset

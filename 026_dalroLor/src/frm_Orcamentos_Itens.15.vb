@@ -442,7 +442,7 @@ Partial Public Class frm_Orcamentos_Itens
 
     End Sub
 
-    Private Sub txt_VlUnitario_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txt_VlUnitario_TextChanged(sender As Object, e As EventArgs) Handles txt_VlUnitario.TextChanged
         ' Keeps the typed unit price as a decimal, 0 when it does not parse.
         valorUnitarioSugerido = ToDecimal(txt_VlUnitario.Text, 0D)
     End Sub

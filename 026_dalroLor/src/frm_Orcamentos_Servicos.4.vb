@@ -419,7 +419,7 @@ Partial Public Class frm_Orcamentos_Servicos
     '//RETORNO..........: Nulo.
     '//ALTERAÇÕES......: 
     '//=============================================================================
-    Private Sub frm_Orcamentos_Servicos_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frm_Orcamentos_Servicos_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         Try
             ' ADO raises an error when Close is called on a recordset that is not open, so each
             ' one is checked first.
@@ -455,7 +455,7 @@ Partial Public Class frm_Orcamentos_Servicos
     '//RETORNO..........: Nulo.
     '//ALTERAÇÕES......: 
     '//=============================================================================
-    Private Sub frm_Orcamentos_Servicos_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub frm_Orcamentos_Servicos_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         Try
             Dim Nr_Cupom_Fiscal As String = ""
 
@@ -564,7 +564,7 @@ Partial Public Class frm_Orcamentos_Servicos
     '//RETORNO..........: Nulo.
     '//ALTERAÇÕES......: 
     '//=============================================================================
-    Private Sub frm_Orcamentos_Servicos_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub frm_Orcamentos_Servicos_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
         Try
             Enter_Tab(Me, e)
 

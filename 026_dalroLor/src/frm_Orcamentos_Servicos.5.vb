@@ -32,7 +32,7 @@ Partial Public Class frm_Orcamentos_Servicos
     ''' Order matters. The recordsets get their connection and client cursor before the header and
     ''' totals load. The payment-term index is computed before Novo or Localizar runs.
     ''' </summary>
-    Private Sub frm_Orcamentos_Servicos_Shown(sender As Object, e As EventArgs)
+    Private Sub frm_Orcamentos_Servicos_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
 
         Try
 
@@ -94,7 +94,7 @@ Partial Public Class frm_Orcamentos_Servicos
     ''' Windows Forms raises Load before Shown, so these services exist by the time Shown loads
     ''' data.
     ''' </summary>
-    Private Sub frm_Orcamentos_Servicos_Load(sender As Object, e As EventArgs)
+    Private Sub frm_Orcamentos_Servicos_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         Dim Tb As New TabOrderManager(Me)
 
@@ -118,7 +118,7 @@ Partial Public Class frm_Orcamentos_Servicos
     ''' <summary>
     ''' The user is asked only if they hold X_Alterar and btn_Editar is disabled.
     ''' </summary>
-    Private Sub frm_Orcamentos_Servicos_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs)
+    Private Sub frm_Orcamentos_Servicos_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles MyBase.FormClosing
 
         Try
 
@@ -161,15 +161,15 @@ Partial Public Class frm_Orcamentos_Servicos
 
     End Sub
 
-    Private Sub txt_Servico_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Servico_GotFocus(sender As Object, e As EventArgs) Handles txt_Servico.GotFocus
         ComFocus(Me, txt_Servico, "Código do Serviço.", 0)
     End Sub
 
-    Private Sub txt_Servico_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Servico_LostFocus(sender As Object, e As EventArgs) Handles txt_Servico.LostFocus
         SemFocus(Me, txt_Servico, 1)
     End Sub
 
-    Private Sub txt_Servico_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Servico_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Servico.KeyPress
         ' The typed character is replaced with the code that Numeros returns for it.
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
@@ -463,7 +463,7 @@ Partial Public Class frm_Orcamentos_Servicos
     ''' Each toolbar button only sends the key configured for its action code. The work is done
     ''' wherever that key is handled.
     ''' </summary>
-    Private Sub btn_Novo_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Novo_Click(sender As Object, e As EventArgs) Handles btn_Novo.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Novo) & "}")
         Catch ex As Exception
@@ -473,7 +473,7 @@ Partial Public Class frm_Orcamentos_Servicos
         End Try
     End Sub
 
-    Private Sub btn_Editar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Editar_Click(sender As Object, e As EventArgs) Handles btn_Editar.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Editar) & "}")
         Catch ex As Exception
@@ -483,7 +483,7 @@ Partial Public Class frm_Orcamentos_Servicos
         End Try
     End Sub
 
-    Private Sub btn_Salvar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Salvar_Click(sender As Object, e As EventArgs) Handles btn_Salvar.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Salvar) & "}")
         Catch ex As Exception
@@ -493,7 +493,7 @@ Partial Public Class frm_Orcamentos_Servicos
         End Try
     End Sub
 
-    Private Sub btn_Cancelar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Cancelar_Click(sender As Object, e As EventArgs) Handles btn_Cancelar.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Cancelar) & "}")
         Catch ex As Exception
@@ -503,7 +503,7 @@ Partial Public Class frm_Orcamentos_Servicos
         End Try
     End Sub
 
-    Private Sub btn_Ajuda_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Ajuda_Click(sender As Object, e As EventArgs) Handles btn_Ajuda.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Ajuda) & "}")
         Catch ex As Exception
@@ -513,7 +513,7 @@ Partial Public Class frm_Orcamentos_Servicos
         End Try
     End Sub
 
-    Private Sub btn_Informacao_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Informacao_Click(sender As Object, e As EventArgs) Handles btn_Informacao.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_InfoTab) & "}")
         Catch ex As Exception

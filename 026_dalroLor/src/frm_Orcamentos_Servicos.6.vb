@@ -9,7 +9,7 @@ Partial Public Class frm_Orcamentos_Servicos
     Dim iTopRow As Integer
     Dim X_Bloquear_Janela_Orcamento As Boolean
 
-    Private Sub btn_Sair_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Sair_Click(sender As Object, e As EventArgs) Handles btn_Sair.Click
         Try
             ' The exit button sends the key configured in Cd_Sair, so the button and that key
             ' follow one path.
@@ -59,15 +59,15 @@ Partial Public Class frm_Orcamentos_Servicos
         End Try
     End Sub
 
-    Private Sub txt_VlUnitario_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlUnitario_GotFocus(sender As Object, e As EventArgs) Handles txt_VlUnitario.GotFocus
         Call ComFocus(Me, txt_VlUnitario, "Valor Unitário.", 0)
     End Sub
 
-    Private Sub txt_VlUnitario_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_VlUnitario_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_VlUnitario.KeyPress
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_VlUnitario_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_VlUnitario_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_VlUnitario.KeyDown
 
         Try
             ' The price-table lookup key does nothing until a numeric service code is entered.
@@ -84,7 +84,7 @@ Partial Public Class frm_Orcamentos_Servicos
         End Try
     End Sub
 
-    Private Sub txt_VlUnitario_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlUnitario_LostFocus(sender As Object, e As EventArgs) Handles txt_VlUnitario.LostFocus
         Call SemFocus(Me, txt_VlUnitario, 1)
     End Sub
 
@@ -118,19 +118,19 @@ Partial Public Class frm_Orcamentos_Servicos
         End Try
     End Sub
 
-    Private Sub txt_NrQuantidade_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_NrQuantidade_GotFocus(sender As Object, e As EventArgs) Handles txt_NrQuantidade.GotFocus
         Call ComFocus(Me, txt_NrQuantidade, "Informa a Quantidade.", 0)
     End Sub
 
-    Private Sub txt_NrQuantidade_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_NrQuantidade_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_NrQuantidade.KeyPress
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_NrQuantidade_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_NrQuantidade_LostFocus(sender As Object, e As EventArgs) Handles txt_NrQuantidade.LostFocus
         Call SemFocus(Me, txt_NrQuantidade, 1)
     End Sub
 
-    Private Sub txt_NrQuantidade_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_NrQuantidade_Validating(sender As Object, e As CancelEventArgs) Handles txt_NrQuantidade.Validating
 
         Try
             If txt_NrQuantidade.Text = txt_DescCampo Then
@@ -363,7 +363,7 @@ Partial Public Class frm_Orcamentos_Servicos
         End Try
     End Sub
 
-    Private Sub txt_Servico_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Servico_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Servico.KeyDown
         Try
             If e.KeyCode = Cd_Campo_Pesq Then
                 Call btn_Produto_Click(sender, e)
@@ -431,15 +431,15 @@ Partial Public Class frm_Orcamentos_Servicos
         End If
     End Sub
 
-    Private Sub txt_OBS_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_OBS_GotFocus(sender As Object, e As EventArgs) Handles txt_OBS.GotFocus
         Call ComFocus(Me, txt_OBS, "Informações Adicionais do Produto. [NF-e]", 0)
     End Sub
 
-    Private Sub txt_OBS_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_OBS_LostFocus(sender As Object, e As EventArgs) Handles txt_OBS.LostFocus
         Call SemFocus(Me, txt_OBS, 1)
     End Sub
 
-    Private Sub txt_OBS_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_OBS_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_OBS.KeyDown
         ' Enter saves unless Control is the modifier. Shift+Enter also saves, but Ctrl+Enter does
         ' not.
         If e.Modifiers <> Keys.Control AndAlso e.KeyCode = Keys.Enter Then
@@ -470,7 +470,7 @@ Partial Public Class frm_Orcamentos_Servicos
         End If
     End Sub
 
-    Private Sub btn_Historico_Alteracoes_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Historico_Alteracoes_Click(sender As Object, e As EventArgs) Handles btn_Historico_Alteracoes.Click
         If IsNumeric(lbl_ID.Text) Then
 
             frm_Nome = Me.Name

@@ -14,7 +14,7 @@ Partial Public Class frm_Ordem_Producao_Produto_Produzido
     ''' </summary>
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
-    Private Sub txt_Lote_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Lote_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Lote.Validating
         Try
             If txt_Lote.Text = "" Then
                 Provider_Erro(frm_Principal.ErrorProvider, txt_Lote, "Código do Lote é Obrigatório.", ErrorIconAlignment.MiddleLeft)
@@ -72,7 +72,7 @@ Partial Public Class frm_Ordem_Producao_Produto_Produzido
     ''' </summary>
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
-    Private Sub btn_Lote_Click(sender As Object, e As System.EventArgs)
+    Private Sub btn_Lote_Click(sender As Object, e As System.EventArgs) Handles btn_Lote.Click
         Try
             ' The lot search opens only when the product code is numeric. Otherwise the click does
             ' nothing.
@@ -90,7 +90,7 @@ Partial Public Class frm_Ordem_Producao_Produto_Produzido
     ''' </summary>
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
-    Private Sub btn_Historico_Alteracoes_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Historico_Alteracoes_Click(sender As Object, e As EventArgs) Handles btn_Historico_Alteracoes.Click
         ' The history opens only when lbl_ID holds a number.
         If IsNumeric(lbl_ID.Text) Then
             frm_Nome = Me.Name
@@ -100,15 +100,15 @@ Partial Public Class frm_Ordem_Producao_Produto_Produzido
 
 #Region "txt_OBS"
 
-    Private Sub txt_OBS_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_OBS_GotFocus(sender As Object, e As EventArgs) Handles txt_OBS.GotFocus
         ComFocus(Me, txt_OBS, "Observações.", 0)
     End Sub
 
-    Private Sub txt_OBS_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_OBS_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_OBS.LostFocus
         SemFocus(Me, txt_OBS, 1)
     End Sub
 
-    Private Sub txt_OBS_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_OBS_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_OBS.KeyDown
         'DataGridView do Grid das Obervações
         If e.Modifiers <> Keys.Control AndAlso e.KeyCode = Keys.Enter Then 'Verifica Se Foi Pressionado Enter
             ' Ctrl+Enter skips this prompt. No is the default button, so a second Enter does not
@@ -120,7 +120,7 @@ Partial Public Class frm_Ordem_Producao_Produto_Produzido
     End Sub
 
     'NUMEROS DE SERIE
-    Private Sub btn_NumerosDeSerie_Click(sender As Object, e As System.EventArgs)
+    Private Sub btn_NumerosDeSerie_Click(sender As Object, e As System.EventArgs) Handles btn_NumerosDeSerie.Click
         ' Serial numbers open only when lbl_ID holds a number.
         If IsNumeric(lbl_ID.Text) Then
             Centra_Detalhamento(frm_Ordem_Producao_Produto_Produzido_Numero_Serie, 1)
@@ -374,7 +374,7 @@ Partial Public Class frm_Ordem_Producao_Produto_Produzido
         Return 0
     End Function
 
-    Private Sub txt_Produto_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txt_Produto_TextChanged(sender As Object, e As EventArgs) Handles txt_Produto.TextChanged
         ' Clearing the product or typing non-digits leaves the lot fields as they were.
         If IsNumeric(txt_Produto.Text) Then
             ConfiguraCamposLote()

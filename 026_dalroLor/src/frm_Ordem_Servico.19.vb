@@ -74,7 +74,7 @@ Partial Public Class frm_Ordem_Servico
     ''' receives TbOrdem_Servico and needs it still assigned. Each recordset is closed only if it is
     ''' open, then its reference is dropped.
     ''' </summary>
-    Private Sub frm_Ordem_Servico_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frm_Ordem_Servico_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
 
         'Parte 15: Rotina de fechamento do Form
 
@@ -101,7 +101,7 @@ Partial Public Class frm_Ordem_Servico
 
     End Sub
 
-    Private Sub frm_Ordem_Servico_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub frm_Ordem_Servico_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
 
         'Parte 14: Rotina do Evento KeyDown
 
@@ -213,7 +213,7 @@ Partial Public Class frm_Ordem_Servico
 
     End Sub
 
-    Private Sub frm_Ordem_Servico_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub frm_Ordem_Servico_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
 
         'Parte 16: Rotina do Evento KeyPress
         Try
@@ -229,7 +229,7 @@ Partial Public Class frm_Ordem_Servico
 
 
     'Parte 18: Declaração dos Botões
-    Private Sub btn_Novo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Novo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Novo.Click
         Try
             ' Each toolbar button sends its mapped key, so buttons and shortcuts share one path
             ' through the KeyDown handler. The key name is wrapped in braces as SendKeys expects.
@@ -240,7 +240,7 @@ Partial Public Class frm_Ordem_Servico
             Trata_Erros(mensagem, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub btn_Editar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Editar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Editar.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Editar) & "}")
         Catch ex As Exception
@@ -249,7 +249,7 @@ Partial Public Class frm_Ordem_Servico
             Trata_Erros(mensagem, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub btn_Excluir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Excluir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Excluir.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Excluir) & "}")
         Catch ex As Exception
@@ -259,7 +259,7 @@ Partial Public Class frm_Ordem_Servico
         End Try
     End Sub
 
-    Private Sub btn_Pesquisar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Pesquisar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Pesquisar.Click
         Try
             'Caso Queira Voltar ao Form de Onde Está Sendo Chamado Preencher Esta Variável Caso Chamado de Outro Form
             frm_Chamou = Me.Name
@@ -271,7 +271,7 @@ Partial Public Class frm_Ordem_Servico
         End Try
     End Sub
 
-    Private Sub btn_Salvar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Salvar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Salvar.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Salvar) & "}")
         Catch ex As Exception
@@ -280,7 +280,7 @@ Partial Public Class frm_Ordem_Servico
             Trata_Erros(mensagem, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub btn_Ajuda_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Ajuda_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Ajuda.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Ajuda) & "}")
         Catch ex As Exception
@@ -289,7 +289,7 @@ Partial Public Class frm_Ordem_Servico
             Trata_Erros(mensagem, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub btn_Informacao_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Informacao_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Informacao.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_InfoTab) & "}")
         Catch ex As Exception
@@ -298,7 +298,7 @@ Partial Public Class frm_Ordem_Servico
             Trata_Erros(mensagem, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub btn_Sair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Sair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Sair.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Sair) & "}")
         Catch ex As Exception
@@ -307,7 +307,7 @@ Partial Public Class frm_Ordem_Servico
             Trata_Erros(mensagem, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub frm_Ordem_Servico_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frm_Ordem_Servico_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         Try
             ' Localizar runs when frm_Chamou or frm_Nome equals "CHAMOU_CADASTRO" and
             ' Codigo_Pesquisado is positive. When both match, it runs twice.

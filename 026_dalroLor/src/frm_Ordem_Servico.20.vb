@@ -21,7 +21,7 @@ Partial Public Class frm_Ordem_Servico
 #Region "Procedimentos"
 
 
-    Private Sub frm_Ordem_Servico_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frm_Ordem_Servico_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim TabScheme As nMivorio.TabOrder.TabOrderManager.TabScheme
         Dim TabManager As New nMivorio.TabOrder.TabOrderManager(Me)
 
@@ -217,7 +217,7 @@ Partial Public Class frm_Ordem_Servico
         End If
     End Sub
 
-    Private Sub frm_Ordem_Servico_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frm_Ordem_Servico_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
 
         Try
 
@@ -305,20 +305,20 @@ Partial Public Class frm_Ordem_Servico
 
     End Sub
 
-    Private Sub txt_DtEmissao_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_DtEmissao_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DtEmissao.GotFocus
         Call ComFocus(Me, txt_DtEmissao, "Data de Emissão.", 0)
     End Sub
 
-    Private Sub txt_DtEmissao_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_DtEmissao_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DtEmissao.LostFocus
         Call SemFocus(Me, txt_DtEmissao, 1)
     End Sub
 
-    Private Sub txt_DtEmissao_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_DtEmissao_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_DtEmissao.KeyPress
         ' Numeros maps each key code to the character that reaches the box.
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_DtEmissao_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_DtEmissao_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_DtEmissao.Validating
 
         Try
 
@@ -418,11 +418,11 @@ Partial Public Class frm_Ordem_Servico
 
     End Sub
 
-    Private Sub txt_OBS_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_OBS_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_OBS.GotFocus
         Call ComFocus(Me, txt_OBS, "Observações Gerais.", 0)
     End Sub
 
-    Private Sub txt_OBS_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_OBS_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_OBS.LostFocus
         Call SemFocus(Me, txt_OBS, 1)
     End Sub
 
@@ -456,15 +456,15 @@ Partial Public Class frm_Ordem_Servico
 
     End Sub
 
-    Private Sub ed_Status_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ed_Status_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles ed_Status.GotFocus
         Call ComFocus(Me, ed_Status, "Código do Status.", 0)
     End Sub
 
-    Private Sub ed_Status_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ed_Status_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles ed_Status.LostFocus
         Call SemFocus(Me, ed_Status, 1)
     End Sub
 
-    Private Sub ed_Status_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub ed_Status_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles ed_Status.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
@@ -539,7 +539,7 @@ Partial Public Class frm_Ordem_Servico
 
     End Sub
 
-    Private Sub btn_Detalhamento_Produtos_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Detalhamento_Produtos_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Detalhamento_Produtos.Click
 
         Try
 
@@ -586,16 +586,16 @@ Partial Public Class frm_Ordem_Servico
 
     End Sub
 
-    Private Sub txt_Cliente_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Cliente_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Cliente.GotFocus
         Call ComFocus(Me, txt_Cliente, "Código do Cliente.", 1)
     End Sub
 
-    Private Sub txt_Cliente_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Cliente_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Cliente.LostFocus
         Call SemFocus(Me, txt_Cliente, 1)
     End Sub
 
 
-    Private Sub txt_Cliente_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Cliente_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Cliente.KeyPress
         ' Letras filters the key for the client code, which uses a different rule from the numeric
         ' fields.
         e.KeyChar = Letras(e.KeyChar, True)

@@ -13,7 +13,7 @@ Partial Public Class frm_Ordem_Servico
 
 #Region "Manipuladores de Eventos"
 
-    Private Sub txt_Cliente_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Cliente_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Cliente.KeyDown
         Try
             ' The key held in Cd_Campo_Pesq opens the same search as the button.
             If e.KeyCode = Cd_Campo_Pesq Then btn_Cliente_Click(sender, e)
@@ -22,7 +22,7 @@ Partial Public Class frm_Ordem_Servico
         End Try
     End Sub
 
-    Private Sub txt_Cliente_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Cliente_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Cliente.Validating
 
         Dim Sql As String
         Dim MoedaCodigo As Object = DBNull.Value
@@ -378,19 +378,19 @@ Partial Public Class frm_Ordem_Servico
 
     End Sub
 
-    Private Sub txt_Carteira_GotFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub txt_Carteira_GotFocus(sender As System.Object, e As System.EventArgs) Handles txt_Carteira.GotFocus
         Call ComFocus(Me, txt_Carteira, "Código da Carteira.", 1)
     End Sub
 
-    Private Sub txt_Carteira_LostFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub txt_Carteira_LostFocus(sender As System.Object, e As System.EventArgs) Handles txt_Carteira.LostFocus
         Call SemFocus(Me, txt_Carteira, 1)
     End Sub
 
-    Private Sub txt_Carteira_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Carteira_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Carteira.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Carteira_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Carteira_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txt_Carteira.KeyDown
         Try
             If e.KeyCode = Cd_Campo_Pesq Then btn_Carteira_Click(sender, e)
         Catch ex As Exception
@@ -474,19 +474,19 @@ Partial Public Class frm_Ordem_Servico
 
     End Sub
 
-    Private Sub txt_FrPagto_GotFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub txt_FrPagto_GotFocus(sender As System.Object, e As System.EventArgs) Handles txt_FrPagto.GotFocus
         Call ComFocus(Me, txt_FrPagto, "Código da Forma de Pagamento.", 1)
     End Sub
 
-    Private Sub txt_FrPagto_LostFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub txt_FrPagto_LostFocus(sender As System.Object, e As System.EventArgs) Handles txt_FrPagto.LostFocus
         Call SemFocus(Me, txt_FrPagto, 1)
     End Sub
 
-    Private Sub txt_FrPagto_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_FrPagto_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_FrPagto.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_FrPagto_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_FrPagto_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txt_FrPagto.KeyDown
         Try
             If e.KeyCode = Cd_Campo_Pesq Then btn_FrPagto_Click(sender, e)
         Catch ex As Exception

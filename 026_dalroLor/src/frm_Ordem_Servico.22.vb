@@ -220,19 +220,19 @@ Partial Public Class frm_Ordem_Servico
         e.KeyChar = Letras(e.KeyChar, False)
     End Sub
 
-    Private Sub txt_NrTelefone_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_NrTelefone_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_NrTelefone.GotFocus
         ComFocus(Me, txt_NrTelefone, "Número de Telefone para Contato.", 1)
     End Sub
 
-    Private Sub txt_NrTelefone_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_NrTelefone_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_NrTelefone.LostFocus
         SemFocus(Me, txt_NrTelefone, 1)
     End Sub
 
-    Private Sub txt_NrTelefone_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_NrTelefone_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_NrTelefone.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_NrTelefone_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_NrTelefone_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_NrTelefone.Validating
         Try
             If txt_NrTelefone.Text = txt_DescCampo Then Exit Sub
             If Len(txt_NrTelefone.Text) > 0 Then
@@ -258,19 +258,19 @@ Partial Public Class frm_Ordem_Servico
         End Try
     End Sub
 
-    Private Sub txt_Contato_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Contato_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Contato.GotFocus
         ComFocus(Me, txt_Contato, "Nome para Contato.", 1)
     End Sub
 
-    Private Sub txt_Contato_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Contato_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Contato.LostFocus
         SemFocus(Me, txt_Contato, 1)
     End Sub
 
-    Private Sub txt_Contato_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Contato_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Contato.KeyPress
         e.KeyChar = Letras(e.KeyChar, False)
     End Sub
 
-    Private Sub txt_Contato_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Contato_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_Contato.KeyDown
         Try
             If e.KeyCode = Cd_Campo_Pesq Then
                 btn_Contato_Click(sender, e)
@@ -292,15 +292,15 @@ Partial Public Class frm_Ordem_Servico
         e.KeyChar = Letras(e.KeyChar, False)
     End Sub
 
-    Private Sub lbl_Cliente_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub lbl_Cliente_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles lbl_Cliente.GotFocus
         ComFocus(Me, txt_Cliente_Digitado, "Nome do Cliente.", 1)
     End Sub
 
-    Private Sub lbl_Cliente_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub lbl_Cliente_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles lbl_Cliente.LostFocus
         SemFocus(Me, txt_Cliente_Digitado, 1)
     End Sub
 
-    Private Sub lbl_Cliente_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub lbl_Cliente_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles lbl_Cliente.KeyPress
         e.KeyChar = Letras(e.KeyChar, False)
     End Sub
 

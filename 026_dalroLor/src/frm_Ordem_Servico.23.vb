@@ -390,7 +390,7 @@ Partial Public Class frm_Ordem_Servico
 
     End Sub
 
-    Private Sub btn_Importar_Doc_Click(sender As System.Object, e As EventArgs)
+    Private Sub btn_Importar_Doc_Click(sender As System.Object, e As EventArgs) Handles btn_Importar_Doc.Click
 
         If IsNumeric(lbl_Cod.Text) = True Then
             frm_Chamou = Me.Name

@@ -125,7 +125,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
         End Try
     End Sub
 
-    Private Sub btn_Novo_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btn_Novo_Click(sender As System.Object, e As System.EventArgs) Handles btn_Novo.Click
         Try
             ' Each toolbar button sends its configured shortcut key, so clicks and keystrokes go
             ' through the same key handling.
@@ -135,7 +135,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
         End Try
     End Sub
 
-    Private Sub btn_Editar_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btn_Editar_Click(sender As System.Object, e As System.EventArgs) Handles btn_Editar.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Editar) & "}")
         Catch ex As Exception
@@ -143,7 +143,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
         End Try
     End Sub
 
-    Private Sub btn_Salvar_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btn_Salvar_Click(sender As System.Object, e As System.EventArgs) Handles btn_Salvar.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Salvar) & "}")
         Catch ex As Exception
@@ -151,7 +151,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
         End Try
     End Sub
 
-    Private Sub btn_Cancelar_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btn_Cancelar_Click(sender As System.Object, e As System.EventArgs) Handles btn_Cancelar.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Cancelar) & "}")
         Catch ex As Exception
@@ -159,7 +159,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
         End Try
     End Sub
 
-    Private Sub btn_Ajuda_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btn_Ajuda_Click(sender As System.Object, e As System.EventArgs) Handles btn_Ajuda.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Ajuda) & "}")
         Catch ex As Exception
@@ -167,7 +167,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
         End Try
     End Sub
 
-    Private Sub btn_Informacao_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btn_Informacao_Click(sender As System.Object, e As System.EventArgs) Handles btn_Informacao.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_InfoTab) & "}")
         Catch ex As Exception
@@ -175,7 +175,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
         End Try
     End Sub
 
-    Private Sub btn_Sair_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btn_Sair_Click(sender As System.Object, e As System.EventArgs) Handles btn_Sair.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Sair) & "}")
         Catch ex As Exception
@@ -183,11 +183,11 @@ Partial Public Class frm_Ordem_Servico_Produtos
         End Try
     End Sub
 
-    Private Sub txt_VlUnitario_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_VlUnitario_GotFocus(sender As Object, e As System.EventArgs) Handles txt_VlUnitario.GotFocus
         Call ComFocus(Me, Me.txt_VlUnitario, "Valor Unitário.", 0)
     End Sub
 
-    Private Sub txt_VlUnitario_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_VlUnitario_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_VlUnitario.KeyPress
         ' Typing is blocked until a numeric product code is present.
         If Not IsNumeric(txt_Produto.Text) Then
             e.Handled = True
@@ -198,7 +198,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
         e.KeyChar =  Convert.ToChar(NumerosD(Convert.ToInt32( e.KeyChar), Me.ActiveControl.Text) )
     End Sub
 
-    Private Sub txt_VlUnitario_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_VlUnitario_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txt_VlUnitario.KeyDown
         Try
             If Not IsNumeric(txt_Produto.Text) Then Return
 
@@ -211,7 +211,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
         End Try
     End Sub
 
-    Private Sub txt_VlUnitario_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_VlUnitario_LostFocus(sender As Object, e As System.EventArgs) Handles txt_VlUnitario.LostFocus
         Call SemFocus(Me, Me.txt_VlUnitario, 1)
     End Sub
 
@@ -259,11 +259,11 @@ Partial Public Class frm_Ordem_Servico_Produtos
         End Try
     End Sub
 
-    Private Sub txt_NrQuantidade_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_NrQuantidade_GotFocus(sender As Object, e As System.EventArgs) Handles txt_NrQuantidade.GotFocus
         Call ComFocus(Me, Me.txt_NrQuantidade, "Informa a Quantidade.", 0)
     End Sub
 
-    Private Sub txt_NrQuantidade_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_NrQuantidade_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_NrQuantidade.KeyPress
         If Not IsNumeric(txt_Produto.Text) Then
             e.Handled = True
         End If
@@ -276,11 +276,11 @@ Partial Public Class frm_Ordem_Servico_Produtos
         End If
     End Sub
 
-    Private Sub txt_NrQuantidade_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_NrQuantidade_LostFocus(sender As Object, e As System.EventArgs) Handles txt_NrQuantidade.LostFocus
         Call SemFocus(Me, Me.txt_NrQuantidade, 1)
     End Sub
 
-    Private Sub txt_NrQuantidade_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_NrQuantidade_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_NrQuantidade.Validating
         Try
             If Me.txt_NrQuantidade.Text = txt_DescCampo Then Exit Sub
 
@@ -307,7 +307,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
         End Try
     End Sub
 
-    Private Sub ed_VlTotal_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub ed_VlTotal_GotFocus(sender As Object, e As System.EventArgs) Handles ed_VlTotal.GotFocus
         Call ComFocus(Me, Me.ed_VlTotal, "Valor Total do Produtos.", 0)
     End Sub
 
@@ -315,11 +315,11 @@ Partial Public Class frm_Ordem_Servico_Produtos
         e.KeyChar =  Convert.ToChar( NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text) )
     End Sub
 
-    Private Sub ed_VlTotal_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub ed_VlTotal_LostFocus(sender As Object, e As System.EventArgs) Handles ed_VlTotal.LostFocus
         Call SemFocus(Me, Me.ed_VlTotal, 1)
     End Sub
 
-    Private Sub ed_VlTotal_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub ed_VlTotal_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ed_VlTotal.Validating
         Try
             If ed_VlTotal.Text = txt_DescCampo Then Exit Sub
 
@@ -329,7 +329,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
         End Try
     End Sub
 
-    Private Sub dgv_Detalhamento_DoubleClick(sender As System.Object, e As System.EventArgs)
+    Private Sub dgv_Detalhamento_DoubleClick(sender As System.Object, e As System.EventArgs) Handles dgv_Detalhamento.DoubleClick
         Try
             With dgv_Detalhamento
                 ' The scroll position and selected row are saved because Localizar reloads the

@@ -199,15 +199,15 @@ Partial Public Class frm_Ordem_Servico_Produtos
     End Sub
 #End Region
 
-    Private Sub txt_DtEntrega_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_DtEntrega_GotFocus(sender As Object, e As EventArgs) Handles txt_DtEntrega.GotFocus
         ComFocus(Me, txt_DtEntrega, "Data de Entrega.", 0)
     End Sub
 
-    Private Sub txt_DtEntrega_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_DtEntrega_LostFocus(sender As Object, e As EventArgs) Handles txt_DtEntrega.LostFocus
         SemFocus(Me, txt_DtEntrega)
     End Sub
 
-    Private Sub txt_DtEntrega_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_DtEntrega_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_DtEntrega.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
@@ -215,7 +215,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
     ''' A blank date clears the error and is accepted. A non-blank date must pass Format_Data, or
     ''' focus stays in the box.
     ''' </summary>
-    Private Sub txt_DtEntrega_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_DtEntrega_Validating(sender As Object, e As CancelEventArgs) Handles txt_DtEntrega.Validating
 
         Try
 
@@ -234,11 +234,11 @@ Partial Public Class frm_Ordem_Servico_Produtos
 
     End Sub
 
-    Private Sub txt_OBS_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_OBS_GotFocus(sender As Object, e As EventArgs) Handles txt_OBS.GotFocus
         ComFocus(Me, txt_OBS, "Informações Adicionais do Produto.", 0)
     End Sub
 
-    Private Sub txt_OBS_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_OBS_LostFocus(sender As Object, e As EventArgs) Handles txt_OBS.LostFocus
         SemFocus(Me, txt_OBS)
     End Sub
 
@@ -246,7 +246,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
     ''' Any Ctrl combination is ignored here, so Ctrl+Enter never reaches the save prompt. A plain
     ''' Enter asks for confirmation, with No as the default button.
     ''' </summary>
-    Private Sub txt_OBS_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_OBS_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_OBS.KeyDown
 
         If e.Modifiers = Keys.Control Then Exit Sub
 
@@ -339,7 +339,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
     ''' Same flow as the product link, opening the client registration screen for the technician
     ''' code.
     ''' </summary>
-    Private Sub lkb_Tecnico_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+    Private Sub lkb_Tecnico_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lkb_Tecnico.LinkClicked
 
         frm_Nome = "CHAMOU_CADASTRO"
         frm_Chamou = Name
@@ -365,19 +365,19 @@ Partial Public Class frm_Ordem_Servico_Produtos
     End Sub
 
 #Region "Marca"
-    Private Sub txt_Marca_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Marca_GotFocus(sender As Object, e As EventArgs) Handles txt_Marca.GotFocus
         ComFocus(Me, txt_Marca, "Código da Marca.")
     End Sub
 
-    Private Sub txt_Marca_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Marca_LostFocus(sender As Object, e As EventArgs) Handles txt_Marca.LostFocus
         SemFocus(Me, txt_Marca)
     End Sub
 
-    Private Sub txt_Marca_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Marca_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Marca.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Marca_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Marca_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Marca.KeyDown
 
         Try
             If e.KeyCode = Convert.ToInt32(Cd_Campo_Pesq) Then
@@ -458,19 +458,19 @@ Partial Public Class frm_Ordem_Servico_Produtos
 #End Region
 
 #Region "Modelo"
-    Private Sub txt_Modelo_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Modelo_GotFocus(sender As Object, e As EventArgs) Handles txt_Modelo.GotFocus
         ComFocus(Me, txt_Modelo, "Código do Modelo.")
     End Sub
 
-    Private Sub txt_Modelo_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Modelo_LostFocus(sender As Object, e As EventArgs) Handles txt_Modelo.LostFocus
         SemFocus(Me, txt_Modelo)
     End Sub
 
-    Private Sub txt_Modelo_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Modelo_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Modelo.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Modelo_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Modelo_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Modelo.KeyDown
 
         Try
             If e.KeyCode = Convert.ToInt32(Cd_Campo_Pesq) Then
@@ -551,7 +551,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
     ''' <summary>
     ''' The change history needs a saved item, meaning lbl_ID holds a numeric ID.
     ''' </summary>
-    Private Sub btn_Historico_Alteracoes_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Historico_Alteracoes_Click(sender As Object, e As EventArgs) Handles btn_Historico_Alteracoes.Click
 
         If IsNumeric(lbl_ID.Text) Then
             frm_Nome = Name
@@ -564,24 +564,24 @@ Partial Public Class frm_Ordem_Servico_Produtos
     ''' <summary>
     ''' Serial numbers can be detailed only for an item that already has a numeric ID.
     ''' </summary>
-    Private Sub btn_Serie_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Serie_Click(sender As Object, e As EventArgs) Handles btn_Serie.Click
         If IsNumeric(lbl_ID.Text) Then
             Centra_Detalhamento(frm_Ordem_Servico_Numero_Serie, 1)
         End If
     End Sub
 
 #Region "Desconto"
-    Private Sub txt_PrDesconto_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_PrDesconto_GotFocus(sender As Object, e As EventArgs) Handles txt_PrDesconto.GotFocus
         ComFocus(Me, txt_PrDesconto, "Percentual de Desconto.", 0)
     End Sub
 
-    Private Sub txt_PrDesconto_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_PrDesconto_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_PrDesconto.KeyPress
         ' NumerosD also receives the current text, so its result can depend on what has already
         ' been typed.
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_PrDesconto_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_PrDesconto_LostFocus(sender As Object, e As EventArgs) Handles txt_PrDesconto.LostFocus
         SemFocus(Me, txt_PrDesconto)
     End Sub
 
@@ -589,7 +589,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
     ''' Derives the discount value from the percent. Formata_Campos runs first so the text is
     ''' normalised before the numeric comparison.
     ''' </summary>
-    Private Sub txt_PrDesconto_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_PrDesconto_Validating(sender As Object, e As CancelEventArgs) Handles txt_PrDesconto.Validating
 
         If txt_PrDesconto.Text = txt_DescCampo Then
             Exit Sub
@@ -618,15 +618,15 @@ Partial Public Class frm_Ordem_Servico_Produtos
 
     End Sub
 
-    Private Sub txt_VlDesconto_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlDesconto_GotFocus(sender As Object, e As EventArgs) Handles txt_VlDesconto.GotFocus
         ComFocus(Me, txt_VlDesconto, "Valor do Desconto.", 0)
     End Sub
 
-    Private Sub txt_VlDesconto_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_VlDesconto_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_VlDesconto.KeyPress
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_VlDesconto_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlDesconto_LostFocus(sender As Object, e As EventArgs) Handles txt_VlDesconto.LostFocus
         SemFocus(Me, txt_VlDesconto)
     End Sub
 #End Region

@@ -8,7 +8,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
     ''' total of 200 and a discount of 50 give 50 / 200 * 100 = 25. A discount above the total
     ''' resets both fields to zero instead.
     ''' </summary>
-    Private Sub txt_VlDesconto_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_VlDesconto_Validating(sender As Object, e As CancelEventArgs) Handles txt_VlDesconto.Validating
 
         ' Skips all checks when the text equals Variaveis.txt_DescCampo, the stored previous
         ' value, so an unchanged field is not validated again.
@@ -38,13 +38,13 @@ Partial Public Class frm_Ordem_Servico_Produtos
 
     End Sub
 
-    Private Sub txt_PrComissao_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_PrComissao_GotFocus(sender As Object, e As EventArgs) Handles txt_PrComissao.GotFocus
 
         ComFocus(Me, Me.txt_PrComissao, "Percentual de Comissão.", 0)
 
     End Sub
 
-    Private Sub txt_PrComissao_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_PrComissao_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_PrComissao.KeyPress
 
         ' NumerosD also receives the current text of the active control, while the code fields use
         ' Numeros with the key only.
@@ -52,13 +52,13 @@ Partial Public Class frm_Ordem_Servico_Produtos
 
     End Sub
 
-    Private Sub txt_PrComissao_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_PrComissao_LostFocus(sender As Object, e As EventArgs) Handles txt_PrComissao.LostFocus
 
         SemFocus(Me, Me.txt_PrComissao, 1)
 
     End Sub
 
-    Private Sub txt_PrComissao_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_PrComissao_Validating(sender As Object, e As CancelEventArgs) Handles txt_PrComissao.Validating
         Try
 
             ' Commission has no range check; it is only normalized.
@@ -131,19 +131,19 @@ Partial Public Class frm_Ordem_Servico_Produtos
         End Try
     End Sub
 
-    Private Sub txt_Motivo_VlUnitario_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Motivo_VlUnitario_GotFocus(sender As Object, e As EventArgs) Handles txt_Motivo_VlUnitario.GotFocus
 
         ComFocus(Me, txt_Motivo_VlUnitario, "Motivo Valor Unitário Abaixo Valor Mínimo Permitido", 0)
 
     End Sub
 
-    Private Sub txt_Motivo_VlUnitario_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Motivo_VlUnitario_LostFocus(sender As Object, e As EventArgs) Handles txt_Motivo_VlUnitario.LostFocus
 
         SemFocus(Me, txt_Motivo_VlUnitario, 1)
 
     End Sub
 
-    Private Sub txt_Motivo_VlUnitario_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_Motivo_VlUnitario_Validating(sender As Object, e As CancelEventArgs) Handles txt_Motivo_VlUnitario.Validating
 
         If txt_Motivo_VlUnitario.Text = Variaveis.txt_DescCampo Then Exit Sub
 
@@ -160,7 +160,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
     ''' Only runs for a saved item, which is one with a numeric lbl_ID. After the additional data
     ''' form closes, it can replace the item notes with the text built by Ds_Regra_OS.
     ''' </summary>
-    Private Sub btn_Detalhamento_Informacao_Adicional_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Detalhamento_Informacao_Adicional_Click(sender As Object, e As EventArgs) Handles btn_Detalhamento_Informacao_Adicional.Click
         Try
 
             If Not IsNumeric(Me.lbl_ID.Text) Then Exit Sub
@@ -209,7 +209,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
         End Try
     End Sub
 
-    Private Sub lkb_Marca_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+    Private Sub lkb_Marca_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lkb_Marca.LinkClicked
 
         ' frm_Nome "CHAMOU_CADASTRO" and frm_Chamou tell the brand register that it was opened
         ' from this screen.
@@ -237,7 +237,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
 
     End Sub
 
-    Private Sub lkb_Modelo_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+    Private Sub lkb_Modelo_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lkb_Modelo.LinkClicked
 
         ' Same flow as the brand link, but for the model register.
         Variaveis.frm_Nome = "CHAMOU_CADASTRO"
@@ -261,13 +261,13 @@ Partial Public Class frm_Ordem_Servico_Produtos
 
     End Sub
 
-    Private Sub txt_Departamento_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Departamento_GotFocus(sender As Object, e As EventArgs) Handles txt_Departamento.GotFocus
 
         ComFocus(Me, txt_Departamento, "Código do Departamento.", 0)
 
     End Sub
 
-    Private Sub txt_Departamento_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Departamento_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Departamento.KeyDown
         Try
 
             ' The search key Cd_Campo_Pesq opens the same search as the button.
@@ -278,13 +278,13 @@ Partial Public Class frm_Ordem_Servico_Produtos
         End Try
     End Sub
 
-    Private Sub txt_Departamento_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Departamento_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Departamento.KeyPress
 
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
 
     End Sub
 
-    Private Sub txt_Departamento_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Departamento_LostFocus(sender As Object, e As EventArgs) Handles txt_Departamento.LostFocus
 
         SemFocus(Me, txt_Departamento, 1)
 
@@ -294,7 +294,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
     ''' Looks up the department description for a numeric code. A code with no record cancels
     ''' validation, so focus stays in the field.
     ''' </summary>
-    Private Sub txt_Departamento_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_Departamento_Validating(sender As Object, e As CancelEventArgs) Handles txt_Departamento.Validating
         Try
 
             If txt_Departamento.Text = Variaveis.txt_DescCampo Then Exit Sub
@@ -355,13 +355,13 @@ Partial Public Class frm_Ordem_Servico_Produtos
         End Try
     End Sub
 
-    Private Sub txt_SubDepartamento_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_SubDepartamento_GotFocus(sender As Object, e As EventArgs) Handles txt_SubDepartamento.GotFocus
 
         ComFocus(Me, txt_SubDepartamento, "Código do Sub-Departamento.", 0)
 
     End Sub
 
-    Private Sub txt_SubDepartamento_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_SubDepartamento_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_SubDepartamento.KeyDown
         Try
 
             If e.KeyCode = Cd_Campo_Pesq Then Call btn_SubDepartamento_Click(sender, e)
@@ -371,13 +371,13 @@ Partial Public Class frm_Ordem_Servico_Produtos
         End Try
     End Sub
 
-    Private Sub txt_SubDepartamento_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_SubDepartamento_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_SubDepartamento.KeyPress
 
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
 
     End Sub
 
-    Private Sub txt_SubDepartamento_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_SubDepartamento_LostFocus(sender As Object, e As EventArgs) Handles txt_SubDepartamento.LostFocus
 
         SemFocus(Me, txt_SubDepartamento, 1)
 
@@ -387,7 +387,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
     ''' A sub-department lookup also fills the department code and description from
     ''' SEL_SUBDEPARTAMENTOS, so the two fields always match the chosen sub-department.
     ''' </summary>
-    Private Sub txt_SubDepartamento_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_SubDepartamento_Validating(sender As Object, e As CancelEventArgs) Handles txt_SubDepartamento.Validating
         Try
 
             If txt_SubDepartamento.Text = Variaveis.txt_DescCampo Then Exit Sub
@@ -452,7 +452,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
         End Try
     End Sub
 
-    Private Sub btn_Excluir_Item_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Excluir_Item_Click(sender As Object, e As EventArgs) Handles btn_Excluir_Item.Click
         Try
 
             ' Sends the delete shortcut key, so the button follows the same path as pressing that
@@ -464,7 +464,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
         End Try
     End Sub
 
-    Private Sub btn_Excluir_Multiplos_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Excluir_Multiplos_Click(sender As Object, e As EventArgs) Handles btn_Excluir_Multiplos.Click
         Try
 
             'Ok Chavea a Tela de Exclusão Múltipla com o Nome
@@ -486,7 +486,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
     ''' Needs a saved item. The caller name gets the "_Simplificado" suffix when this screen was
     ''' opened from the simplified order.
     ''' </summary>
-    Private Sub btn_Custos_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Custos_Click(sender As Object, e As EventArgs) Handles btn_Custos.Click
 
         If Not IsNumeric(Me.lbl_ID.Text) Then Exit Sub
 

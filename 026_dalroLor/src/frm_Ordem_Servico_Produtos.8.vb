@@ -312,7 +312,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
         End Try
     End Function
 
-    Private Sub frm_Ordem_Servico_Produtos_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frm_Ordem_Servico_Produtos_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         Try
             If TbOrdem_ServicoItens.State = 1 Then TbOrdem_ServicoItens.Close()
             TbOrdem_ServicoItens = Nothing

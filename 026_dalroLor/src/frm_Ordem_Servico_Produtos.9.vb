@@ -12,7 +12,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
 
 #Region "Eventos KeyDown, KeyPress e Shown"
 
-    Private Sub frm_Ordem_Servico_Produtos_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub frm_Ordem_Servico_Produtos_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
         Try
             Dim CupomFiscal As String = ""
             ' Each shortcut acts only without Shift. With Shift held, the key passes through
@@ -90,7 +90,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
         End Try
     End Sub
 
-    Private Sub frm_Ordem_Servico_Produtos_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub frm_Ordem_Servico_Produtos_KeyPress(sender As Object, e As KeyPressEventArgs) Handles MyBase.KeyPress
         Try
             Call Enter_Tab(Me, e)
         Catch Ex As Exception
@@ -98,7 +98,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
         End Try
     End Sub
 
-    Private Sub frm_Ordem_Servico_Produtos_Shown(sender As Object, e As EventArgs)
+    Private Sub frm_Ordem_Servico_Produtos_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         Try
 
             Call Get_Permissao_Usuario(TbPermissoes, Me)
@@ -287,7 +287,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
     ''' Load runs before Shown. That way the amount panels are already hidden before the form first
     ''' appears, and the billing objects exist before any shortcut key can reach them.
     ''' </summary>
-    Private Sub frm_Ordem_Servico_Produtos_Load(sender As Object, e As EventArgs)
+    Private Sub frm_Ordem_Servico_Produtos_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim tabOrderScheme As nMivorio.TabOrder.TabOrderManager.TabScheme
         Dim tabOrderMgr As New nMivorio.TabOrder.TabOrderManager(Me)
         Try
@@ -321,7 +321,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
     ''' Asks to save when a user with edit rights closes while in edit mode. Edit mode is taken to
     ''' be btn_Editar being disabled.
     ''' </summary>
-    Private Sub frm_Ordem_Servico_Produtos_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub frm_Ordem_Servico_Produtos_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
         Try
 
             ' Comparing the text to 7 converts it to a number, and an empty text would throw. The

@@ -161,7 +161,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
 
 #Region " Ações diversas "
 
-    Private Sub frm_Ordem_Servico_Simplificado_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frm_Ordem_Servico_Simplificado_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
 
         Try
             Call Set_Registro_Bloqueado(True, 0, TbOrdem_Servico, Me)

@@ -55,7 +55,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
         Return Strings.Format(Expression, Style)
     End Function
 
-    Private Sub frm_Ordem_Servico_Simplificado_Load(sender As Object, e As EventArgs)
+    Private Sub frm_Ordem_Servico_Simplificado_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim tabOrder As New nMivorio.TabOrder.TabOrderManager(Me)
         Try
 
@@ -233,7 +233,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
     ''' Closing is gated twice. Status code "7" skips every check, and only users whose permission
     ''' row has X_Alterar = True are asked to save or are held by pending errors.
     ''' </summary>
-    Private Sub frm_Ordem_Servico_Simplificado_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub frm_Ordem_Servico_Simplificado_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
 
         Try
 
@@ -345,16 +345,16 @@ Partial Public Class frm_Ordem_Servico_Simplificado
             Call Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " + System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub txt_DtEmissao_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_DtEmissao_GotFocus(sender As Object, e As EventArgs) Handles txt_DtEmissao.GotFocus
         Call ComFocus(Me, txt_DtEmissao, "Data de Emissão.", 0)
     End Sub
-    Private Sub txt_DtEmissao_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_DtEmissao_LostFocus(sender As Object, e As EventArgs) Handles txt_DtEmissao.LostFocus
         Call SemFocus(Me, txt_DtEmissao, 1)
     End Sub
-    Private Sub txt_DtEmissao_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_DtEmissao_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_DtEmissao.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
-    Private Sub txt_DtEmissao_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_DtEmissao_Validating(sender As Object, e As CancelEventArgs) Handles txt_DtEmissao.Validating
         Try
             ' A blank emission date shows an error but does not cancel, so focus may leave the
             ' field. The icon stays for Verifica_ErrorProvider when the form closes.
@@ -369,16 +369,16 @@ Partial Public Class frm_Ordem_Servico_Simplificado
             Call Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " + System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub txt_DtEntrega_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_DtEntrega_GotFocus(sender As Object, e As EventArgs) Handles txt_DtEntrega.GotFocus
         Call ComFocus(Me, txt_DtEntrega, "Data de Entrega.", 0)
     End Sub
-    Private Sub txt_DtEntrega_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_DtEntrega_LostFocus(sender As Object, e As EventArgs) Handles txt_DtEntrega.LostFocus
         Call SemFocus(Me, txt_DtEntrega, 1)
     End Sub
-    Private Sub txt_DtEntrega_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_DtEntrega_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_DtEntrega.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
-    Private Sub txt_DtEntrega_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_DtEntrega_Validating(sender As Object, e As CancelEventArgs) Handles txt_DtEntrega.Validating
         Try
             ' A blank delivery date follows the same rule as the emission date: it is flagged but
             ' focus may still leave.
@@ -391,22 +391,22 @@ Partial Public Class frm_Ordem_Servico_Simplificado
             Call Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " + System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub txt_OBS_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_OBS_GotFocus(sender As Object, e As EventArgs) Handles txt_OBS.GotFocus
         Call ComFocus(Me, txt_OBS, "Observações Gerais.", 0)
     End Sub
-    Private Sub txt_OBS_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_OBS_LostFocus(sender As Object, e As EventArgs) Handles txt_OBS.LostFocus
         Call SemFocus(Me, txt_OBS, 1)
     End Sub
-    Private Sub txt_HrEntrega_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_HrEntrega_GotFocus(sender As Object, e As EventArgs) Handles txt_HrEntrega.GotFocus
         Call ComFocus(Me, txt_HrEntrega, "Hora para Entrega.", 0)
     End Sub
-    Private Sub txt_HrEntrega_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_HrEntrega_LostFocus(sender As Object, e As EventArgs) Handles txt_HrEntrega.LostFocus
         Call SemFocus(Me, txt_HrEntrega, 1)
     End Sub
-    Private Sub txt_HrEntrega_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_HrEntrega_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_HrEntrega.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
-    Private Sub txt_HrEntrega_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_HrEntrega_Validating(sender As Object, e As CancelEventArgs) Handles txt_HrEntrega.Validating
         Try
             ' The delivery hour is optional. Only non-blank text is checked, and a failed
             ' Format_Hora keeps focus.
@@ -415,13 +415,13 @@ Partial Public Class frm_Ordem_Servico_Simplificado
             Call Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " + System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub ed_Status_GotFocus(sender As Object, e As EventArgs)
+    Private Sub ed_Status_GotFocus(sender As Object, e As EventArgs) Handles ed_Status.GotFocus
         Call ComFocus(Me, ed_Status, "Código do Status.", 0)
     End Sub
-    Private Sub ed_Status_LostFocus(sender As Object, e As EventArgs)
+    Private Sub ed_Status_LostFocus(sender As Object, e As EventArgs) Handles ed_Status.LostFocus
         Call SemFocus(Me, ed_Status, 1)
     End Sub
-    Private Sub ed_Status_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub ed_Status_KeyPress(sender As Object, e As KeyPressEventArgs) Handles ed_Status.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
     Private Sub ed_Status_Validating(sender As Object, e As CancelEventArgs)

@@ -28,7 +28,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
 
 #Region "Produtos"
 
-    Private Sub btn_Detalhamento_Produtos_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Detalhamento_Produtos_Click(sender As Object, e As EventArgs) Handles btn_Detalhamento_Produtos.Click
         Try
             'Se estiver bloqueado o registro eu não deixo entrar pois alguem já esta alterando o mesmo.
             If Set_Registro_Bloqueado(True, 1, TbOrdem_Servico, Me) Then Exit Sub       'Verifica se o registro está bloqueado
@@ -74,21 +74,21 @@ Partial Public Class frm_Ordem_Servico_Simplificado
 
 #Region "Cliente"
 
-    Private Sub txt_Cliente_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Cliente_GotFocus(sender As Object, e As EventArgs) Handles txt_Cliente.GotFocus
         ComFocus(Me, txt_Cliente, "Código do Cliente.", 1)
     End Sub
 
-    Private Sub txt_Cliente_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Cliente_LostFocus(sender As Object, e As EventArgs) Handles txt_Cliente.LostFocus
         SemFocus(Me, txt_Cliente, 1)
     End Sub
 
-    Private Sub txt_Cliente_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Cliente_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Cliente.KeyPress
         ' Unlike the numeric-only fields, this one accepts letters. Non-numeric text is handled by
         ' opening the customer search window in Validating.
         e.KeyChar = CChar(Letras(e.KeyChar, True))
     End Sub
 
-    Private Sub txt_Cliente_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Cliente_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Cliente.KeyDown
         Try
             'Abaixo, rotina para teclas de atalho
             If e.KeyCode = Cd_Campo_Pesq Then btn_Cliente_Click(sender, e)      'Zoom
@@ -97,7 +97,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
         End Try
     End Sub
 
-    Private Sub txt_Cliente_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_Cliente_Validating(sender As Object, e As CancelEventArgs) Handles txt_Cliente.Validating
         ' Cd_Moeda starts as DBNull and is read only on the direct numeric lookup that finds a
         ' record. When no record is found, when the customer is picked through the search window,
         ' or when the field is empty, the currency fields below are cleared.
@@ -289,19 +289,19 @@ Partial Public Class frm_Ordem_Servico_Simplificado
 
 #Region "Equipamento"
 
-    Private Sub txt_Equipamento_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Equipamento_GotFocus(sender As Object, e As EventArgs) Handles txt_Equipamento.GotFocus
         ComFocus(Me, txt_Equipamento, "Código do Equipamento.", 0)
     End Sub
 
-    Private Sub txt_Equipamento_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Equipamento_LostFocus(sender As Object, e As EventArgs) Handles txt_Equipamento.LostFocus
         SemFocus(Me, txt_Equipamento, 1)
     End Sub
 
-    Private Sub txt_Equipamento_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Equipamento_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Equipamento.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Equipamento_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Equipamento_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Equipamento.KeyDown
         Try
             If e.KeyCode = Cd_Campo_Pesq Then btn_Equipamento_Click(sender, e)      'Zoom
         Catch ex As Exception
@@ -309,7 +309,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
         End Try
     End Sub
 
-    Private Sub txt_Equipamento_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_Equipamento_Validating(sender As Object, e As CancelEventArgs) Handles txt_Equipamento.Validating
         Try
             If txt_Equipamento.Text = txt_DescCampo Then Exit Sub                               'Tab ou Enter Sem Modificação
             If IsNumeric(txt_Equipamento.Text) = True Then
@@ -366,19 +366,19 @@ Partial Public Class frm_Ordem_Servico_Simplificado
 
 #Region "Carteira"
 
-    Private Sub txt_Carteira_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Carteira_GotFocus(sender As Object, e As EventArgs) Handles txt_Carteira.GotFocus
         ComFocus(Me, txt_Carteira, "Código da Carteira.", 1)
     End Sub
 
-    Private Sub txt_Carteira_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Carteira_LostFocus(sender As Object, e As EventArgs) Handles txt_Carteira.LostFocus
         SemFocus(Me, txt_Carteira, 1)
     End Sub
 
-    Private Sub txt_Carteira_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Carteira_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Carteira.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Carteira_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Carteira_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Carteira.KeyDown
         Try
             If e.KeyCode = Cd_Campo_Pesq Then btn_Carteira_Click(sender, e)      'Zoom
         Catch ex As Exception
@@ -459,19 +459,19 @@ Partial Public Class frm_Ordem_Servico_Simplificado
 
 #Region "Forma de Pagamento"
 
-    Private Sub txt_FrPagto_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_FrPagto_GotFocus(sender As Object, e As EventArgs) Handles txt_FrPagto.GotFocus
         ComFocus(Me, txt_FrPagto, "Código da Forma de Pagamento.", 1)
     End Sub
 
-    Private Sub txt_FrPagto_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_FrPagto_LostFocus(sender As Object, e As EventArgs) Handles txt_FrPagto.LostFocus
         SemFocus(Me, txt_FrPagto, 1)
     End Sub
 
-    Private Sub txt_FrPagto_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_FrPagto_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_FrPagto.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_FrPagto_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_FrPagto_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_FrPagto.KeyDown
         Try
             If e.KeyCode = Cd_Campo_Pesq Then btn_FrPagto_Click(sender, e)      'Zoom
         Catch ex As Exception

@@ -43,26 +43,26 @@ Partial Public Class frm_Ordem_Servico_Simplificado
 
     End Sub
 
-    Private Sub txt_Marca_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Marca_GotFocus(sender As Object, e As EventArgs) Handles txt_Marca.GotFocus
 
         Procedures.ComFocus(Me, Me.txt_Marca, "Código da Marca.", 1)
 
     End Sub
 
-    Private Sub txt_Marca_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Marca_LostFocus(sender As Object, e As EventArgs) Handles txt_Marca.LostFocus
 
         Procedures.SemFocus(Me, Me.txt_Marca, 1)
 
     End Sub
 
-    Private Sub txt_Marca_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Marca_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Marca.KeyPress
 
         ' Each typed key is replaced by whatever Funcoes.Numeros returns for its character code.
         e.KeyChar = Convert.ToChar(Funcoes.Numeros(Convert.ToInt32(e.KeyChar)))
 
     End Sub
 
-    Private Sub txt_Marca_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Marca_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Marca.KeyDown
 
         Try
 
@@ -81,7 +81,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
 
     End Sub
 
-    Private Sub txt_Marca_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_Marca_Validating(sender As Object, e As CancelEventArgs) Handles txt_Marca.Validating
 
         Try
 
@@ -171,25 +171,25 @@ Partial Public Class frm_Ordem_Servico_Simplificado
 
     End Sub
 
-    Private Sub txt_Modelo_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Modelo_GotFocus(sender As Object, e As EventArgs) Handles txt_Modelo.GotFocus
 
         Procedures.ComFocus(Me, Me.txt_Modelo, "Código do Modelo.", 1)
 
     End Sub
 
-    Private Sub txt_Modelo_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Modelo_LostFocus(sender As Object, e As EventArgs) Handles txt_Modelo.LostFocus
 
         Procedures.SemFocus(Me, Me.txt_Modelo, 1)
 
     End Sub
 
-    Private Sub txt_Modelo_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Modelo_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Modelo.KeyPress
 
         e.KeyChar = Convert.ToChar(Funcoes.Numeros(Convert.ToInt32(e.KeyChar)))
 
     End Sub
 
-    Private Sub txt_Modelo_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Modelo_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Modelo.KeyDown
 
         Try
 
@@ -207,7 +207,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
 
     End Sub
 
-    Private Sub txt_Modelo_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_Modelo_Validating(sender As Object, e As CancelEventArgs) Handles txt_Modelo.Validating
 
         Try
 
@@ -302,43 +302,43 @@ Partial Public Class frm_Ordem_Servico_Simplificado
 
     End Sub
 
-    Private Sub txt_NrSerie_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_NrSerie_GotFocus(sender As Object, e As EventArgs) Handles txt_NrSerie.GotFocus
 
         Procedures.ComFocus(Me, Me.txt_NrSerie, "Código/Número de Série.", 1)
 
     End Sub
 
-    Private Sub txt_NrSerie_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_NrSerie_LostFocus(sender As Object, e As EventArgs) Handles txt_NrSerie.LostFocus
 
         Procedures.SemFocus(Me, Me.txt_NrSerie, 1)
 
     End Sub
 
-    Private Sub txt_NrSerie_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_NrSerie_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_NrSerie.KeyPress
 
         e.KeyChar = (Funcoes.Letras(e.KeyChar, False))
 
     End Sub
 
-    Private Sub txt_NrTelefone_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_NrTelefone_GotFocus(sender As Object, e As EventArgs) Handles txt_NrTelefone.GotFocus
 
         Procedures.ComFocus(Me, Me.txt_NrTelefone, "Número de Telefone para Contato.", 1)
 
     End Sub
 
-    Private Sub txt_NrTelefone_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_NrTelefone_LostFocus(sender As Object, e As EventArgs) Handles txt_NrTelefone.LostFocus
 
         Procedures.SemFocus(Me, Me.txt_NrTelefone, 1)
 
     End Sub
 
-    Private Sub txt_NrTelefone_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_NrTelefone_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_NrTelefone.KeyPress
 
         e.KeyChar = Convert.ToChar(Funcoes.Numeros(Convert.ToInt32(e.KeyChar)))
 
     End Sub
 
-    Private Sub txt_NrTelefone_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_NrTelefone_Validating(sender As Object, e As CancelEventArgs) Handles txt_NrTelefone.Validating
 
         Try
 
@@ -393,25 +393,25 @@ Partial Public Class frm_Ordem_Servico_Simplificado
 
     End Sub
 
-    Private Sub txt_Contato_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Contato_GotFocus(sender As Object, e As EventArgs) Handles txt_Contato.GotFocus
 
         Procedures.ComFocus(Me, Me.txt_Contato, "Nome para Contato.", 1)
 
     End Sub
 
-    Private Sub txt_Contato_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Contato_LostFocus(sender As Object, e As EventArgs) Handles txt_Contato.LostFocus
 
         Procedures.SemFocus(Me, Me.txt_Contato, 1)
 
     End Sub
 
-    Private Sub txt_Contato_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Contato_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Contato.KeyPress
 
         e.KeyChar = (Funcoes.Letras(e.KeyChar, False))
 
     End Sub
 
-    Private Sub txt_Contato_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Contato_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Contato.KeyDown
 
         Try
 
@@ -429,61 +429,61 @@ Partial Public Class frm_Ordem_Servico_Simplificado
 
     End Sub
 
-    Private Sub lbl_Equipamento_GotFocus(sender As Object, e As EventArgs)
+    Private Sub lbl_Equipamento_GotFocus(sender As Object, e As EventArgs) Handles lbl_Equipamento.GotFocus
 
         Procedures.ComFocus(Me, Me.lbl_Equipamento, "Nome do Equipamento.", 1)
 
     End Sub
 
-    Private Sub lbl_Equipamento_LostFocus(sender As Object, e As EventArgs)
+    Private Sub lbl_Equipamento_LostFocus(sender As Object, e As EventArgs) Handles lbl_Equipamento.LostFocus
 
         Procedures.SemFocus(Me, Me.lbl_Equipamento, 1)
 
     End Sub
 
-    Private Sub lbl_Equipamento_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub lbl_Equipamento_KeyPress(sender As Object, e As KeyPressEventArgs) Handles lbl_Equipamento.KeyPress
 
         e.KeyChar = (Funcoes.Letras(e.KeyChar, False))
 
     End Sub
 
-    Private Sub lbl_Cliente_GotFocus(sender As Object, e As EventArgs)
+    Private Sub lbl_Cliente_GotFocus(sender As Object, e As EventArgs) Handles lbl_Cliente.GotFocus
 
         Procedures.ComFocus(Me, Me.txt_Cliente_Digitado, "Nome do Cliente.", 1)
 
     End Sub
 
-    Private Sub lbl_Cliente_LostFocus(sender As Object, e As EventArgs)
+    Private Sub lbl_Cliente_LostFocus(sender As Object, e As EventArgs) Handles lbl_Cliente.LostFocus
 
         Procedures.SemFocus(Me, Me.txt_Cliente_Digitado, 1)
 
     End Sub
 
-    Private Sub lbl_Cliente_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub lbl_Cliente_KeyPress(sender As Object, e As KeyPressEventArgs) Handles lbl_Cliente.KeyPress
 
         e.KeyChar = (Funcoes.Letras(e.KeyChar, False))
 
     End Sub
 
-    Private Sub txt_Codigo_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Codigo_GotFocus(sender As Object, e As EventArgs) Handles txt_Codigo.GotFocus
 
         Procedures.ComFocus(Me, Me.txt_Codigo, "Código para Pesquisar.", 0)
 
     End Sub
 
-    Private Sub txt_Codigo_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Codigo_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Codigo.KeyPress
 
         e.KeyChar = Convert.ToChar(Funcoes.Numeros(Convert.ToInt32(e.KeyChar)))
 
     End Sub
 
-    Private Sub txt_Codigo_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Codigo_LostFocus(sender As Object, e As EventArgs) Handles txt_Codigo.LostFocus
 
         Procedures.SemFocus(Me, Me.txt_Codigo, 1)
 
     End Sub
 
-    Private Sub txt_Codigo_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_Codigo_Validating(sender As Object, e As CancelEventArgs) Handles txt_Codigo.Validating
 
         Try
 
@@ -591,7 +591,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
 
     End Sub
 
-    Private Sub btn_Historico_Alteracoes_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Historico_Alteracoes_Click(sender As Object, e As EventArgs) Handles btn_Historico_Alteracoes.Click
 
         ' The change history opens only when txt_Codigo holds a number.
         If IsNumeric(Me.txt_Codigo.Text) Then
@@ -604,7 +604,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
 
     End Sub
 
-    Private Sub btn_Custos_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Custos_Click(sender As Object, e As EventArgs) Handles btn_Custos.Click
 
         ' The cost screen opens only when lbl_Cod holds a number. Variaveis.frm_Chamou is set
         ' first so the cost screen can see which form called it.
@@ -618,55 +618,55 @@ Partial Public Class frm_Ordem_Servico_Simplificado
 
     End Sub
 
-    Private Sub txt_Ano_Fabricacao_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Ano_Fabricacao_GotFocus(sender As Object, e As EventArgs) Handles txt_Ano_Fabricacao.GotFocus
 
         Procedures.ComFocus(Me, Me.txt_Ano_Fabricacao, "Ano de Fabricação.", 1)
 
     End Sub
 
-    Private Sub txt_Ano_Fabricacao_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Ano_Fabricacao_LostFocus(sender As Object, e As EventArgs) Handles txt_Ano_Fabricacao.LostFocus
 
         Procedures.SemFocus(Me, Me.txt_Ano_Fabricacao, 1)
 
     End Sub
 
-    Private Sub txt_Ano_Fabricacao_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Ano_Fabricacao_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Ano_Fabricacao.KeyPress
 
         e.KeyChar = Convert.ToChar(Funcoes.Numeros(Convert.ToInt32(e.KeyChar)))
 
     End Sub
 
-    Private Sub txt_Ano_Modelo_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Ano_Modelo_GotFocus(sender As Object, e As EventArgs) Handles txt_Ano_Modelo.GotFocus
 
         Procedures.ComFocus(Me, Me.txt_Ano_Modelo, "Ano Modelo Fabricação.", 1)
 
     End Sub
 
-    Private Sub txt_Ano_Modelo_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Ano_Modelo_LostFocus(sender As Object, e As EventArgs) Handles txt_Ano_Modelo.LostFocus
 
         Procedures.SemFocus(Me, Me.txt_Ano_Modelo, 1)
 
     End Sub
 
-    Private Sub txt_Ano_Modelo_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Ano_Modelo_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Ano_Modelo.KeyPress
 
         e.KeyChar = Convert.ToChar(Funcoes.Numeros(Convert.ToInt32(e.KeyChar)))
 
     End Sub
 
-    Private Sub txt_NrPlaca_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_NrPlaca_GotFocus(sender As Object, e As EventArgs) Handles txt_NrPlaca.GotFocus
 
         Procedures.ComFocus(Me, Me.txt_NrPlaca, "Número da Placa.", 1)
 
     End Sub
 
-    Private Sub txt_NrPlaca_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_NrPlaca_LostFocus(sender As Object, e As EventArgs) Handles txt_NrPlaca.LostFocus
 
         Procedures.SemFocus(Me, Me.txt_NrPlaca, 1)
 
     End Sub
 
-    Private Sub txt_NrPlaca_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_NrPlaca_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_NrPlaca.KeyPress
 
         e.KeyChar = (Funcoes.Letras(e.KeyChar, False))
 

@@ -5,7 +5,7 @@ Imports Mivorio.Empresarial.BD
 Partial Public Class frm_Ordem_Servico_Simplificado
     Inherits System.Windows.Forms.Form
 
-    Private Sub txt_NrPlaca_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_NrPlaca_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_NrPlaca.Validating
 
         Try
             If txt_NrPlaca.Text = txt_DescCampo Then Exit Sub
@@ -105,19 +105,19 @@ Partial Public Class frm_Ordem_Servico_Simplificado
         End Try
     End Sub
 
-    Private Sub txt_NrRenavam_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_NrRenavam_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_NrRenavam.GotFocus
         Call ComFocus(Me, txt_NrRenavam, "Número do Renavam.", 1)
     End Sub
 
-    Private Sub txt_NrRenavam_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_NrRenavam_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_NrRenavam.LostFocus
         Call SemFocus(Me, txt_NrRenavam, 1)
     End Sub
 
-    Private Sub txt_NrRenavam_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_NrRenavam_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_NrRenavam.KeyPress
         e.KeyChar = Letras(e.KeyChar, False)
     End Sub
 
-    Private Sub btn_Imprimir_DAV_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Imprimir_DAV_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Imprimir_DAV.Click
 
         If X_PDV = True Then
             If Verifica_Documento_ImpressoECF_NaoFiscal(Me.Name, lbl_Cod.Text, True) = True Then Exit Sub
@@ -129,23 +129,23 @@ Partial Public Class frm_Ordem_Servico_Simplificado
 
     End Sub
 
-    Private Sub btn_ImprimirOrdemDeServico_Click(sender As Object, e As EventArgs)
+    Private Sub btn_ImprimirOrdemDeServico_Click(sender As Object, e As EventArgs) Handles btn_ImprimirOrdemDeServico.Click
         Call Relatorio(0)
     End Sub
 
-    Private Sub txt_Quilometragem_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Quilometragem_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Quilometragem.GotFocus
         Call ComFocus(Me, txt_Quilometragem, "Quilometragem/KM do Veículo.", 0)
     End Sub
 
-    Private Sub txt_Quilometragem_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Quilometragem_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Quilometragem.KeyPress
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_Quilometragem_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Quilometragem_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Quilometragem.LostFocus
         Call SemFocus(Me, txt_Quilometragem, 1)
     End Sub
 
-    Private Sub txt_Quilometragem_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Quilometragem_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Quilometragem.Validating
         If txt_Quilometragem.Text <> txt_DescCampo Then Call Formata_Campos()
     End Sub
 
@@ -362,7 +362,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
 
     End Sub
 
-    Private Sub btn_Importar_Doc_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Importar_Doc_Click(sender As Object, e As EventArgs) Handles btn_Importar_Doc.Click
 
         If IsNumeric(lbl_Cod.Text) Then
             frm_Chamou = Me.Name

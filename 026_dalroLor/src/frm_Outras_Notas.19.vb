@@ -130,40 +130,40 @@ Partial Public Class frm_Outras_Notas
         Call Enter_Tab(Me, e)
     End Sub
 
-    Private Sub btn_Novo_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Novo_Click(sender As Object, e As EventArgs) Handles btn_Novo.Click
         ' Each toolbar button sends its shortcut key, so buttons and keyboard both go through
         ' frm_Outras_Notas_KeyDown. SendKeys needs braces around a named key.
         SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Novo) & "}")
     End Sub
 
 
-    Private Sub btn_Editar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Editar_Click(sender As Object, e As EventArgs) Handles btn_Editar.Click
         SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Editar) & "}")
     End Sub
 
-    Private Sub btn_Excluir_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Excluir_Click(sender As Object, e As EventArgs) Handles btn_Excluir.Click
         SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Excluir) & "}")
     End Sub
 
-    Private Sub btn_Pesquisar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Pesquisar_Click(sender As Object, e As EventArgs) Handles btn_Pesquisar.Click
         ' frm_Chamou is set here before the search shortcut is sent. The keyboard search path does
         ' not set it.
         frm_Chamou = Me.Name
         SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Pesquisar) & "}")
     End Sub
 
-    Private Sub btn_Salvar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Salvar_Click(sender As Object, e As EventArgs) Handles btn_Salvar.Click
         SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Salvar) & "}")
     End Sub
 
-    Private Sub btn_Cancelar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Cancelar_Click(sender As Object, e As EventArgs) Handles btn_Cancelar.Click
         ' Set_Registro_Bloqueado is called before the cancel key is sent, so it runs before
         ' Cancelar. The keyboard cancel path does not call it.
         Set_Registro_Bloqueado(True, 0, TbNotaEmitida, Me)
         SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Cancelar) & "}")
     End Sub
 
-    Private Sub btn_Ajuda_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Ajuda_Click(sender As Object, e As EventArgs) Handles btn_Ajuda.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Ajuda) & "}")
 
@@ -173,7 +173,7 @@ Partial Public Class frm_Outras_Notas
         End Try
     End Sub
 
-    Private Sub btn_Informacao_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Informacao_Click(sender As Object, e As EventArgs) Handles btn_Informacao.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_InfoTab) & "}")
 
@@ -183,7 +183,7 @@ Partial Public Class frm_Outras_Notas
         End Try
     End Sub
 
-    Private Sub btn_Sair_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Sair_Click(sender As Object, e As EventArgs) Handles btn_Sair.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Sair) & "}")
 
@@ -476,15 +476,15 @@ Partial Public Class frm_Outras_Notas
         Return sql.ToString()
     End Function
 
-    Private Sub txt_Entidade_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Entidade_GotFocus(sender As Object, e As EventArgs) Handles txt_Entidade.GotFocus
         Call ComFocus(Me, txt_Entidade, "Código da Entidade.", 1)
     End Sub
 
-    Private Sub txt_Entidade_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Entidade_LostFocus(sender As Object, e As EventArgs) Handles txt_Entidade.LostFocus
         Call SemFocus(Me, txt_Entidade, 1)
     End Sub
 
-    Private Sub txt_Entidade_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Entidade_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Entidade.KeyDown
         Try
             ' The search key in the entity field opens the same lookup as the entity button.
             If e.KeyCode = Cd_Campo_Pesq Then
@@ -497,7 +497,7 @@ Partial Public Class frm_Outras_Notas
         End Try
     End Sub
 
-    Private Sub txt_Entidade_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Entidade_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Entidade.KeyPress
         e.KeyChar = Letras(e.KeyChar, True)
     End Sub
 

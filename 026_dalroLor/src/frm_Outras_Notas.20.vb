@@ -12,7 +12,7 @@ Imports Mivorio.Empresarial.BD
 Partial Public Class frm_Outras_Notas
     Inherits System.Windows.Forms.Form
 
-    Private Sub txt_Entidade_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Entidade_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Entidade.Validating
         Dim Rst_Entidade As ADODB.Recordset
         Dim Qr_Entidade As String
 
@@ -139,24 +139,24 @@ Partial Public Class frm_Outras_Notas
         End Try
     End Sub
 
-    Private Sub txt_Transportador_GotFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub txt_Transportador_GotFocus(sender As System.Object, e As System.EventArgs) Handles txt_Transportador.GotFocus
         Procedures.ComFocus(Me, Me.txt_Transportador, "Código do Transportador.", 1)
     End Sub
 
-    Private Sub txt_Transportador_LostFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub txt_Transportador_LostFocus(sender As System.Object, e As System.EventArgs) Handles txt_Transportador.LostFocus
         Procedures.SemFocus(Me, Me.txt_Transportador, 1)
     End Sub
-    Private Sub txt_Transportador_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Transportador_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Transportador.KeyPress
         e.KeyChar = Convert.ToChar(Funcoes.Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
-    Private Sub txt_Transportador_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Transportador_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_Transportador.KeyDown
         Try
             If e.KeyCode = CType(Variaveis.Cd_Campo_Pesq, Keys) Then btn_Transportador_Click(sender, e)
         Catch ex As Exception
             Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, ex)
         End Try
     End Sub
-    Private Sub txt_Transportador_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Transportador_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Transportador.Validating
         Dim Rst_Transportador As ADODB.Recordset
         Dim Qr_Transportador As String
 
@@ -215,24 +215,24 @@ Partial Public Class frm_Outras_Notas
         End Try
     End Sub
 
-    Private Sub txt_Carteira_GotFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub txt_Carteira_GotFocus(sender As System.Object, e As System.EventArgs) Handles txt_Carteira.GotFocus
         Procedures.ComFocus(Me, Me.txt_Carteira, "Código da Carteira.", 1)
     End Sub
-    Private Sub txt_Carteira_LostFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub txt_Carteira_LostFocus(sender As System.Object, e As System.EventArgs) Handles txt_Carteira.LostFocus
         Procedures.SemFocus(Me, Me.txt_Carteira, 1)
     End Sub
-    Private Sub txt_Carteira_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Carteira_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Carteira.KeyPress
         e.KeyChar = Convert.ToChar(Funcoes.Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Carteira_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Carteira_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_Carteira.KeyDown
         Try
             If e.KeyCode = CType(Variaveis.Cd_Campo_Pesq, Keys) Then btn_Carteira_Click(sender, e)
         Catch ex As Exception
             Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, ex)
         End Try
     End Sub
-    Private Sub txt_Carteira_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Carteira_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Carteira.Validating
         Dim Rst_Carteira As ADODB.Recordset
         Dim Qr_Carteira As String
 
@@ -324,16 +324,16 @@ Partial Public Class frm_Outras_Notas
             Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, ex)
         End Try
     End Sub
-    Private Sub txt_FrPagto_GotFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub txt_FrPagto_GotFocus(sender As System.Object, e As System.EventArgs) Handles txt_FrPagto.GotFocus
         Procedures.ComFocus(Me, Me.txt_FrPagto, "Código da Forma de Pagamento.", 1)
     End Sub
-    Private Sub txt_FrPagto_LostFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub txt_FrPagto_LostFocus(sender As System.Object, e As System.EventArgs) Handles txt_FrPagto.LostFocus
         Procedures.SemFocus(Me, Me.txt_FrPagto, 1)
     End Sub
-    Private Sub txt_FrPagto_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_FrPagto_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_FrPagto.KeyPress
         e.KeyChar = Convert.ToChar(Funcoes.Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
-    Private Sub txt_FrPagto_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_FrPagto_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_FrPagto.Validating
         Try
             If Not IsNumeric(Me.txt_Entidade.Text) Then
                 Procedures.Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Entidade, "Código da Entidade é Obrigatório.", ErrorIconAlignment.MiddleLeft)
@@ -410,7 +410,7 @@ Partial Public Class frm_Outras_Notas
 
 
 
-    Private Sub ed_Filial_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ed_Filial_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ed_Filial.GotFocus
         Try
             Call Procedures.ComFocus(Me, Me.ed_Filial, "Código da Filial.", 1)
         Catch ex As Exception

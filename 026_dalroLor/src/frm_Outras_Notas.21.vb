@@ -7,7 +7,7 @@ Imports Mivorio.Empresarial.DBO
 Partial Public Class frm_Outras_Notas
     Inherits System.Windows.Forms.Form
 
-    Private Sub ed_Filial_LostFocus(sender As Object, e As EventArgs)
+    Private Sub ed_Filial_LostFocus(sender As Object, e As EventArgs) Handles ed_Filial.LostFocus
         Try
 
             Call Procedures.SemFocus(Me, ed_Filial, Procedures.Justifica.Direita_Zeros)
@@ -19,7 +19,7 @@ Partial Public Class frm_Outras_Notas
         End Try
     End Sub
 
-    Private Sub ed_Filial_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub ed_Filial_KeyPress(sender As Object, e As KeyPressEventArgs) Handles ed_Filial.KeyPress
         e.KeyChar = Convert.ToChar(Funcoes.Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
@@ -132,19 +132,19 @@ Partial Public Class frm_Outras_Notas
         e.KeyChar = CChar(Funcoes.Letras(e.KeyChar, False))
     End Sub
 
-    Private Sub txt_DtEmissao_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_DtEmissao_GotFocus(sender As Object, e As EventArgs) Handles txt_DtEmissao.GotFocus
         Call Procedures.ComFocus(Me, txt_DtEmissao, "Data de Emissão.", Procedures.Alinhamento_Foco_nMivorio.Esquerda)
     End Sub
 
-    Private Sub txt_DtEmissao_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_DtEmissao_LostFocus(sender As Object, e As EventArgs) Handles txt_DtEmissao.LostFocus
         Call Procedures.SemFocus(Me, txt_DtEmissao, Procedures.Justifica.Direita_Zeros)
     End Sub
 
-    Private Sub txt_DtEmissao_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_DtEmissao_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_DtEmissao.KeyPress
         e.KeyChar = Convert.ToChar(Funcoes.Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_DtEmissao_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_DtEmissao_Validating(sender As Object, e As CancelEventArgs) Handles txt_DtEmissao.Validating
         Try
 
             If Trim(txt_DtEmissao.Text) <> "" Then
@@ -186,19 +186,19 @@ Partial Public Class frm_Outras_Notas
         End Try
     End Sub
 
-    Private Sub txt_DtLancamento_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_DtLancamento_GotFocus(sender As Object, e As EventArgs) Handles txt_DtLancamento.GotFocus
         Call Procedures.ComFocus(Me, txt_DtLancamento, "Data de Saída.", Procedures.Alinhamento_Foco_nMivorio.Esquerda)
     End Sub
 
-    Private Sub txt_DtLancamento_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_DtLancamento_LostFocus(sender As Object, e As EventArgs) Handles txt_DtLancamento.LostFocus
         Call Procedures.SemFocus(Me, txt_DtLancamento, Procedures.Justifica.Direita_Zeros)
     End Sub
 
-    Private Sub txt_DtLancamento_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_DtLancamento_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_DtLancamento.KeyPress
         e.KeyChar = Convert.ToChar(Funcoes.Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_DtLancamento_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_DtLancamento_Validating(sender As Object, e As CancelEventArgs) Handles txt_DtLancamento.Validating
         Try
 
             If Trim(txt_DtLancamento.Text) <> "" Then
@@ -381,7 +381,7 @@ Partial Public Class frm_Outras_Notas
         End Try
     End Sub
 
-    Private Sub txt_VlFrete_NF_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlFrete_NF_GotFocus(sender As Object, e As EventArgs) Handles txt_VlFrete_NF.GotFocus
         Try
 
             Call Procedures.ComFocus(Me, txt_VlFrete_NF, "Valor do Frete da Nota Fiscal.", Procedures.Alinhamento_Foco_nMivorio.Esquerda)
@@ -393,7 +393,7 @@ Partial Public Class frm_Outras_Notas
         End Try
     End Sub
 
-    Private Sub txt_VlFrete_NF_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_VlFrete_NF_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_VlFrete_NF.KeyPress
         ' When Verifica_Itens returns True the keystroke is dropped, whatever the key.
         e.Handled = Verifica_Itens()
         ' ActiveControl is this box while it receives keys, so NumerosD sees the text already
@@ -401,7 +401,7 @@ Partial Public Class frm_Outras_Notas
         e.KeyChar = Convert.ToChar(Funcoes.NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_VlFrete_NF_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlFrete_NF_LostFocus(sender As Object, e As EventArgs) Handles txt_VlFrete_NF.LostFocus
         Try
 
             Call Procedures.SemFocus(Me, txt_VlFrete_NF, Procedures.Justifica.Direita_Zeros)
@@ -413,7 +413,7 @@ Partial Public Class frm_Outras_Notas
         End Try
     End Sub
 
-    Private Sub txt_VlFrete_NF_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_VlFrete_NF_Validating(sender As Object, e As CancelEventArgs) Handles txt_VlFrete_NF.Validating
         Try
 
             If txt_VlFrete_NF.Text = Variaveis.txt_DescCampo Then
@@ -431,26 +431,26 @@ Partial Public Class frm_Outras_Notas
         End Try
     End Sub
 
-    Private Sub txt_VlFrete_NF_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txt_VlFrete_NF_TextChanged(sender As Object, e As EventArgs) Handles txt_VlFrete_NF.TextChanged
         ' This is set on every text change and never reset on this form.
         X_Alterou_Valores = True
     End Sub
 
-    Private Sub txt_VlOutras_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlOutras_GotFocus(sender As Object, e As EventArgs) Handles txt_VlOutras.GotFocus
         Call Procedures.ComFocus(Me, txt_VlOutras, "Outros Valores.", Procedures.Alinhamento_Foco_nMivorio.Esquerda)
     End Sub
 
-    Private Sub txt_VlOutras_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_VlOutras_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_VlOutras.KeyPress
         e.Handled = Verifica_Itens()
 
         e.KeyChar = Convert.ToChar(Funcoes.NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_VlOutras_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlOutras_LostFocus(sender As Object, e As EventArgs) Handles txt_VlOutras.LostFocus
         Call Procedures.SemFocus(Me, txt_VlOutras, Procedures.Justifica.Direita_Zeros)
     End Sub
 
-    Private Sub txt_VlOutras_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_VlOutras_Validating(sender As Object, e As CancelEventArgs) Handles txt_VlOutras.Validating
         Try
 
             If txt_VlOutras.Text = Variaveis.txt_DescCampo Then
@@ -468,11 +468,11 @@ Partial Public Class frm_Outras_Notas
         End Try
     End Sub
 
-    Private Sub txt_VlOutras_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txt_VlOutras_TextChanged(sender As Object, e As EventArgs) Handles txt_VlOutras.TextChanged
         X_Alterou_Valores = True
     End Sub
 
-    Private Sub txt_VlDesconto_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlDesconto_GotFocus(sender As Object, e As EventArgs) Handles txt_VlDesconto.GotFocus
         Try
 
             Call Procedures.ComFocus(Me, txt_VlDesconto, "Valor do Desconto.", Procedures.Alinhamento_Foco_nMivorio.Esquerda)
@@ -484,13 +484,13 @@ Partial Public Class frm_Outras_Notas
         End Try
     End Sub
 
-    Private Sub txt_VlDesconto_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_VlDesconto_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_VlDesconto.KeyPress
         e.Handled = Verifica_Itens()
 
         e.KeyChar = Convert.ToChar(Funcoes.NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_VlDesconto_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlDesconto_LostFocus(sender As Object, e As EventArgs) Handles txt_VlDesconto.LostFocus
         Try
 
             Call Procedures.SemFocus(Me, txt_VlDesconto, Procedures.Justifica.Direita_Zeros)
@@ -502,7 +502,7 @@ Partial Public Class frm_Outras_Notas
         End Try
     End Sub
 
-    Private Sub txt_VlDesconto_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_VlDesconto_Validating(sender As Object, e As CancelEventArgs) Handles txt_VlDesconto.Validating
         Try
 
             If txt_VlDesconto.Text = Variaveis.txt_DescCampo Then
@@ -528,25 +528,25 @@ Partial Public Class frm_Outras_Notas
         End Try
     End Sub
 
-    Private Sub txt_VlDesconto_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txt_VlDesconto_TextChanged(sender As Object, e As EventArgs) Handles txt_VlDesconto.TextChanged
         X_Alterou_Valores = True
     End Sub
 
-    Private Sub txt_VlSeguro_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlSeguro_GotFocus(sender As Object, e As EventArgs) Handles txt_VlSeguro.GotFocus
         Call Procedures.ComFocus(Me, txt_VlSeguro, "Valor do Seguro.", Procedures.Alinhamento_Foco_nMivorio.Esquerda)
     End Sub
 
-    Private Sub txt_VlSeguro_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_VlSeguro_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_VlSeguro.KeyPress
         e.Handled = Verifica_Itens()
 
         e.KeyChar = Convert.ToChar(Funcoes.NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_VlSeguro_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlSeguro_LostFocus(sender As Object, e As EventArgs) Handles txt_VlSeguro.LostFocus
         Call Procedures.SemFocus(Me, txt_VlSeguro, Procedures.Justifica.Direita_Zeros)
     End Sub
 
-    Private Sub txt_VlSeguro_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_VlSeguro_Validating(sender As Object, e As CancelEventArgs) Handles txt_VlSeguro.Validating
         Try
 
             If txt_VlSeguro.Text = Variaveis.txt_DescCampo Then
@@ -564,11 +564,11 @@ Partial Public Class frm_Outras_Notas
         End Try
     End Sub
 
-    Private Sub txt_VlSeguro_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txt_VlSeguro_TextChanged(sender As Object, e As EventArgs) Handles txt_VlSeguro.TextChanged
         X_Alterou_Valores = True
     End Sub
 
-    Private Sub ed_Filial_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub ed_Filial_KeyDown(sender As Object, e As KeyEventArgs) Handles ed_Filial.KeyDown
         Try
 
             ' The search key opens the same branch search as the button.
@@ -585,7 +585,7 @@ Partial Public Class frm_Outras_Notas
         End Try
     End Sub
 
-    Private Sub txt_FrPagto_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_FrPagto_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_FrPagto.KeyDown
         Try
 
             If e.KeyCode = Variaveis.Cd_Campo_Pesq Then
@@ -709,7 +709,7 @@ Partial Public Class frm_Outras_Notas
         End Try
     End Sub
 
-    Private Sub btn_Detalhamento_Servicos_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Detalhamento_Servicos_Click(sender As Object, e As EventArgs) Handles btn_Detalhamento_Servicos.Click
         Try
 
             If Procedures.Set_Registro_Bloqueado(True, 1, TbNotaEmitida, Me) Then
@@ -761,7 +761,7 @@ Partial Public Class frm_Outras_Notas
         End Try
     End Sub
 
-    Private Sub txt_OBS_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_OBS_GotFocus(sender As Object, e As EventArgs) Handles txt_OBS.GotFocus
         Call Procedures.ComFocus(Me, txt_OBS, "Observações Gerais.", Procedures.Alinhamento_Foco_nMivorio.Esquerda)
     End Sub
 End Class

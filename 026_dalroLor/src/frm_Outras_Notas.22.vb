@@ -24,13 +24,13 @@ Partial Public Class frm_Outras_Notas
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub txt_OBS_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_OBS_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_OBS.LostFocus
 
         SemFocus(Me, txt_OBS, 1)
 
     End Sub
 
-    Private Sub txt_OBS_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_OBS_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_OBS.KeyDown
 
         Try
             ' Ctrl combinations return early, so shortcuts never trigger a save or the item
@@ -86,7 +86,7 @@ Partial Public Class frm_Outras_Notas
 
     End Sub
 
-    Private Sub btn_Nota_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Nota_Click(sender As Object, e As EventArgs) Handles btn_Nota.Click
 
         ' Hidden while issuing, and shown again after the note is emitted, when saving is declined
         ' or when a required reason is missing.
@@ -238,26 +238,26 @@ Partial Public Class frm_Outras_Notas
         End Try
     End Function
 
-    Private Sub ed_Status_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ed_Status_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles ed_Status.GotFocus
 
         ComFocus(Me, ed_Status, "Código do Cliente.", 1)
 
     End Sub
 
-    Private Sub ed_Status_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ed_Status_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles ed_Status.LostFocus
 
         SemFocus(Me, ed_Status, 1)
 
     End Sub
 
-    Private Sub ed_Status_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub ed_Status_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles ed_Status.KeyPress
 
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
 
     End Sub
 
 
-    Private Sub ed_Status_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub ed_Status_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ed_Status.Validating
 
         Try
 
@@ -273,19 +273,19 @@ Partial Public Class frm_Outras_Notas
 
     End Sub
 
-    Private Sub txt_TipoDoc_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_TipoDoc_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_TipoDoc.GotFocus
 
         ComFocus(Me, txt_TipoDoc, "Código da Operação - Tipo de Documento.", 1)
 
     End Sub
 
-    Private Sub txt_TipoDoc_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_TipoDoc_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_TipoDoc.LostFocus
 
         SemFocus(Me, txt_TipoDoc, 1)
 
     End Sub
 
-    Private Sub txt_TipoDoc_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_TipoDoc_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_TipoDoc.KeyDown
 
         Try
 
@@ -301,13 +301,13 @@ Partial Public Class frm_Outras_Notas
 
     End Sub
 
-    Private Sub txt_TipoDoc_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_TipoDoc_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_TipoDoc.KeyPress
 
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
 
     End Sub
 
-    Private Sub txt_TipoDoc_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_TipoDoc_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_TipoDoc.Validating
 
         Dim Cd_TipoDoc As String
 

@@ -150,7 +150,7 @@ Sair:
         End Try
     End Sub
 
-    Private Sub btn_ConsultaNFE_Click(sender As Object, e As EventArgs)
+    Private Sub btn_ConsultaNFE_Click(sender As Object, e As EventArgs) Handles btn_ConsultaNFE.Click
         Try
             If Trim(ed_NFE.Text) = "" Then
                 Exit Sub
@@ -167,7 +167,7 @@ Sair:
         End Try
     End Sub
 
-    Private Sub btn_Consulta_ReciboNFE_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Consulta_ReciboNFE_Click(sender As Object, e As EventArgs) Handles btn_Consulta_ReciboNFE.Click
         Try
             If Not IsNumeric(lbl_Cod.Text) Then
                 Exit Sub
@@ -259,19 +259,19 @@ Sair:
         End Try
     End Sub
 
-    Private Sub txt_Veiculo_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Veiculo_GotFocus(sender As Object, e As EventArgs) Handles txt_Veiculo.GotFocus
         Call ComFocus(Me, txt_Veiculo, "Código do Veículo.", 1)
     End Sub
 
-    Private Sub txt_Veiculo_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Veiculo_LostFocus(sender As Object, e As EventArgs) Handles txt_Veiculo.LostFocus
         Call SemFocus(Me, txt_Veiculo, 1)
     End Sub
 
-    Private Sub txt_Veiculo_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Veiculo_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Veiculo.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Veiculo_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Veiculo_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Veiculo.KeyDown
         Try
             If e.KeyCode = Cd_Campo_Pesq Then
                 Call btn_Veiculo_Click(sender, e)
@@ -281,7 +281,7 @@ Sair:
         End Try
     End Sub
 
-    Private Sub txt_Veiculo_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_Veiculo_Validating(sender As Object, e As CancelEventArgs) Handles txt_Veiculo.Validating
         Try
             ' When the text equals txt_DescCampo, validation is skipped.
             If txt_Veiculo.Text = txt_DescCampo Then
@@ -356,58 +356,58 @@ Sair:
         End Try
     End Sub
 
-    Private Sub txt_QtdeVolumes_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_QtdeVolumes_GotFocus(sender As Object, e As EventArgs) Handles txt_QtdeVolumes.GotFocus
         Call ComFocus(Me, txt_QtdeVolumes, "Quantidade de Volumes.", 0)
     End Sub
 
-    Private Sub txt_QtdeVolumes_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_QtdeVolumes_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_QtdeVolumes.KeyPress
         ' NumerosD receives the current text so it can judge the key against what has already been
         ' typed.
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_QtdeVolumes_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_QtdeVolumes_LostFocus(sender As Object, e As EventArgs) Handles txt_QtdeVolumes.LostFocus
         Call SemFocus(Me, txt_QtdeVolumes, 1)
     End Sub
 
-    Private Sub txt_QtdeVolumes_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_QtdeVolumes_Validating(sender As Object, e As CancelEventArgs) Handles txt_QtdeVolumes.Validating
         ' Formata_Campos is called for the whole form, not only for this field.
         Call Formata_Campos()
     End Sub
 
-    Private Sub txt_NrPeso_Liquido_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_NrPeso_Liquido_GotFocus(sender As Object, e As EventArgs) Handles txt_NrPeso_Liquido.GotFocus
         Call ComFocus(Me, txt_NrPeso_Liquido, "Peso Liquido.", 0)
     End Sub
 
-    Private Sub txt_NrPeso_Liquido_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_NrPeso_Liquido_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_NrPeso_Liquido.KeyPress
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_NrPeso_Liquido_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_NrPeso_Liquido_LostFocus(sender As Object, e As EventArgs) Handles txt_NrPeso_Liquido.LostFocus
         Call SemFocus(Me, txt_NrPeso_Liquido, 1)
     End Sub
 
-    Private Sub txt_NrPeso_Liquido_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_NrPeso_Liquido_Validating(sender As Object, e As CancelEventArgs) Handles txt_NrPeso_Liquido.Validating
         Call Formata_Campos()
     End Sub
 
-    Private Sub txt_NrPeso_Bruto_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_NrPeso_Bruto_GotFocus(sender As Object, e As EventArgs) Handles txt_NrPeso_Bruto.GotFocus
         Call ComFocus(Me, txt_NrPeso_Bruto, "Peso Bruto.", 0)
     End Sub
 
-    Private Sub txt_NrPeso_Bruto_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_NrPeso_Bruto_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_NrPeso_Bruto.KeyPress
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_NrPeso_Bruto_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_NrPeso_Bruto_LostFocus(sender As Object, e As EventArgs) Handles txt_NrPeso_Bruto.LostFocus
         Call SemFocus(Me, txt_NrPeso_Bruto, 1)
     End Sub
 
-    Private Sub txt_NrPeso_Bruto_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_NrPeso_Bruto_Validating(sender As Object, e As CancelEventArgs) Handles txt_NrPeso_Bruto.Validating
         Call Formata_Campos()
     End Sub
 
-    Private Sub btn_Importar_Doc_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Importar_Doc_Click(sender As Object, e As EventArgs) Handles btn_Importar_Doc.Click
         ' Documents can be imported only for a record that has been saved.
         If IsNumeric(lbl_Cod.Text) Then
             Variaveis.frm_Chamou = Me.Name
@@ -415,19 +415,19 @@ Sair:
         End If
     End Sub
 
-    Private Sub txt_Hora_Saida_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Hora_Saida_GotFocus(sender As Object, e As EventArgs) Handles txt_Hora_Saida.GotFocus
         Call ComFocus(Me, txt_Hora_Saida, "Hora de Saida.", 0)
     End Sub
 
-    Private Sub txt_Hora_Saida_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Hora_Saida_LostFocus(sender As Object, e As EventArgs) Handles txt_Hora_Saida.LostFocus
         Call SemFocus(Me, txt_Hora_Saida, 1)
     End Sub
 
-    Private Sub txt_Hora_Saida_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Hora_Saida_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Hora_Saida.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Hora_Saida_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_Hora_Saida_Validating(sender As Object, e As CancelEventArgs) Handles txt_Hora_Saida.Validating
         Try
             ' An empty departure time is accepted. Otherwise focus stays until Format_Hora accepts
             ' the value.
@@ -441,7 +441,7 @@ Sair:
         End Try
     End Sub
 
-    Private Sub btn_VisualizarDanfe_Click(sender As Object, e As EventArgs)
+    Private Sub btn_VisualizarDanfe_Click(sender As Object, e As EventArgs) Handles btn_VisualizarDanfe.Click
         Try
             If Not IsNumeric(lbl_Cod.Text) Then
                 Exit Sub
@@ -454,7 +454,7 @@ Sair:
         End Try
     End Sub
 
-    Private Sub btn_VisualizarNF_Click(sender As Object, e As EventArgs)
+    Private Sub btn_VisualizarNF_Click(sender As Object, e As EventArgs) Handles btn_VisualizarNF.Click
         Try
             If Not IsNumeric(lbl_Cod.Text) Then
                 Exit Sub
@@ -475,15 +475,15 @@ Sair:
         Return retornarValorConsulta(Of Integer)($"SELECT count(*) FROM TBL_FINANCEIRO_FORMAS_PAGAMENTO_DIAS WHERE CD_FORMA_PAGAMENTO = {codigoFormaPagamento}", 0, False)
     End Function
 
-    Private Sub txt_Finalidade_NFe_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Finalidade_NFe_GotFocus(sender As Object, e As EventArgs) Handles txt_Finalidade_NFe.GotFocus
         Call ComFocus(Me, txt_Finalidade_NFe, "Código da Finalidade da NF-e.", 1)
     End Sub
 
-    Private Sub txt_Finalidade_NFe_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Finalidade_NFe_LostFocus(sender As Object, e As EventArgs) Handles txt_Finalidade_NFe.LostFocus
         Call SemFocus(Me, txt_Finalidade_NFe, 1)
     End Sub
 
-    Private Sub txt_Finalidade_NFe_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Finalidade_NFe_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Finalidade_NFe.KeyDown
         Try
             If e.KeyCode = Cd_Campo_Pesq Then
                 Call btn_Finalidade_NFe_Click(sender, e)
@@ -493,7 +493,7 @@ Sair:
         End Try
     End Sub
 
-    Private Sub txt_Finalidade_NFe_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Finalidade_NFe_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Finalidade_NFe.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 

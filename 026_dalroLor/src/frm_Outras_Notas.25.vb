@@ -32,15 +32,15 @@ Partial Public Class frm_Outras_Notas
 #End Region
 
 #Region "Tipo NFe"
-    Private Sub txt_Tipo_NFe_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Tipo_NFe_GotFocus(sender As Object, e As EventArgs) Handles txt_Tipo_NFe.GotFocus
         Call ComFocus(Me, txt_Tipo_NFe, "Código do Tipo de NF-e.", 1)
     End Sub
 
-    Private Sub txt_Tipo_NFe_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Tipo_NFe_LostFocus(sender As Object, e As EventArgs) Handles txt_Tipo_NFe.LostFocus
         Call SemFocus(Me, txt_Tipo_NFe, 1)
     End Sub
 
-    Private Sub txt_Tipo_NFe_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Tipo_NFe_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Tipo_NFe.KeyDown
         Try
 
             ' The Cd_Campo_Pesq key shows the same list as the button.
@@ -54,7 +54,7 @@ Partial Public Class frm_Outras_Notas
         End Try
     End Sub
 
-    Private Sub txt_Tipo_NFe_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Tipo_NFe_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Tipo_NFe.KeyPress
         ' The character code returned by Numeros replaces the typed key.
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
@@ -118,7 +118,7 @@ Partial Public Class frm_Outras_Notas
 
 
 #Region "Frete a Pagar"
-    Private Sub txt_VlFrete_Conhecimento_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlFrete_Conhecimento_GotFocus(sender As Object, e As EventArgs) Handles txt_VlFrete_Conhecimento.GotFocus
 
         Try
             Call ComFocus(Me, txt_VlFrete_Conhecimento, "Valor do Frete a Pagar.", 0)
@@ -128,14 +128,14 @@ Partial Public Class frm_Outras_Notas
         End Try
     End Sub
 
-    Private Sub txt_VlFrete_Conhecimento_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_VlFrete_Conhecimento_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_VlFrete_Conhecimento.KeyPress
         ' When Verifica_Itens returns True the keystroke is discarded. NumerosD then filters the
         ' key against the active control's current text.
         e.Handled = Verifica_Itens()
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_VlFrete_Conhecimento_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlFrete_Conhecimento_LostFocus(sender As Object, e As EventArgs) Handles txt_VlFrete_Conhecimento.LostFocus
 
         Try
             Call SemFocus(Me, txt_VlFrete_Conhecimento, 1)
@@ -146,7 +146,7 @@ Partial Public Class frm_Outras_Notas
 
     End Sub
 
-    Private Sub txt_VlFrete_Conhecimento_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_VlFrete_Conhecimento_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_VlFrete_Conhecimento.Validating
         Try
 
             ' Text equal to txt_DescCampo is left unformatted.
@@ -159,7 +159,7 @@ Partial Public Class frm_Outras_Notas
         End Try
     End Sub
 
-    Private Sub txt_VlFrete_Conhecimento_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txt_VlFrete_Conhecimento_TextChanged(sender As Object, e As EventArgs) Handles txt_VlFrete_Conhecimento.TextChanged
         ' Set on every text change, including changes made by code, and never cleared here.
         X_Alterou_Valores = True
     End Sub
@@ -167,7 +167,7 @@ Partial Public Class frm_Outras_Notas
 #End Region
 
 #Region "Visualizar XML"
-    Private Sub btn_NFe_VisualizarXML_Click(sender As Object, e As EventArgs)
+    Private Sub btn_NFe_VisualizarXML_Click(sender As Object, e As EventArgs) Handles btn_NFe_VisualizarXML.Click
         Try
             ' A note with no saved code has no XML to open.
             If Not IsNumeric(lbl_Cod.Text) Then Exit Sub
@@ -259,7 +259,7 @@ Partial Public Class frm_Outras_Notas
 
     End Sub
 
-    Private Sub btn_Receituario_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Receituario_Click(sender As Object, e As EventArgs) Handles btn_Receituario.Click
 
         Try
             ' Nothing happens unless VerificarExistenciaReceitasCrea passes for the current
@@ -299,19 +299,19 @@ Partial Public Class frm_Outras_Notas
     End Sub
 
 
-    Private Sub txt_Frete_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Frete_GotFocus(sender As Object, e As EventArgs) Handles txt_Frete.GotFocus
         Call ComFocus(Me, txt_Frete, "Código do Frete.", 1)
     End Sub
 
-    Private Sub txt_Frete_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Frete_LostFocus(sender As Object, e As EventArgs) Handles txt_Frete.LostFocus
         Call SemFocus(Me, txt_Frete, 1)
     End Sub
 
-    Private Sub txt_Frete_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Frete_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Frete.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Frete_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Frete_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Frete.KeyDown
         Try
             If e.KeyCode = Cd_Campo_Pesq Then
                 Call btn_Frete_Click(sender, e)

@@ -128,7 +128,7 @@ Partial Public Class frm_Outras_Notas
         Formata_Campos()
     End Sub
 
-    Private Sub btn_Integracao_Contabil_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Integracao_Contabil_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Integracao_Contabil.Click
         If IsNumeric(lbl_Cod.Text) Then
             frm_Nome = Me.Name
             Centra_Pesquisa(frm_Consulta_Lancamentos_Contabeis, frm_Nome)

@@ -142,7 +142,7 @@ Partial Public Class frm_Outras_Notas
         End Try
     End Sub
 
-    Private Sub btn_Estornar_Chegada_Mercadoria_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Estornar_Chegada_Mercadoria_Click(sender As Object, e As EventArgs) Handles btn_Estornar_Chegada_Mercadoria.Click
         Try
             If Not IsNumeric(lbl_Cod.Text) Then Exit Sub
             If Not IsNumeric(txt_TipoDoc.Text) Then Exit Sub

@@ -166,7 +166,7 @@ Partial Public Class frm_Outras_Notas
     ''' Looks up the wallet only when the text is numeric, because the value is concatenated
     ''' straight into the SQL.
     ''' </summary>
-    Private Sub txt_Carteira_TextChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub txt_Carteira_TextChanged(sender As System.Object, e As System.EventArgs) Handles txt_Carteira.TextChanged
 
         If txt_Carteira.Text <> "" Then
 

@@ -1177,17 +1177,17 @@ Public Class frm_Outras_Notas_Declaracao_Importacao
 #End Region
 
 #Region "txt_Vl_AFRMM"
-    Private Sub txt_Vl_AFRMM_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Vl_AFRMM_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Vl_AFRMM.GotFocus
         Call ComFocus(Me, txt_Vl_AFRMM, "Valor da Cotação do Dia.", 0)
     End Sub
-    Private Sub txt_Vl_AFRMM_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Vl_AFRMM_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Vl_AFRMM.KeyPress
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
-    Private Sub txt_Vl_AFRMM_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Vl_AFRMM_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Vl_AFRMM.LostFocus
         SemFocus(Me, txt_Vl_AFRMM, 1)
         Call Formata_Campos()
     End Sub
-    Private Sub cmb_Forma_Importacao_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub cmb_Forma_Importacao_KeyDown(sender As Object, e As KeyEventArgs) Handles cmb_Forma_Importacao.KeyDown
         If e.KeyCode = Keys.Return Then
             If MsgBox("Confirma Gravar Informações de Importação?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, My.Application.Info.Title) = MsgBoxResult.Yes Then
                 Call Gravar(0)

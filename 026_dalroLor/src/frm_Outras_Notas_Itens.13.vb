@@ -4,15 +4,15 @@ Imports System.Reflection
 Partial Public Class frm_Outras_Notas_Itens
     Inherits System.Windows.Forms.Form
 
-    Private Sub txt_Almoxarifado_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Almoxarifado_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Almoxarifado.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Almoxarifado_LostFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub txt_Almoxarifado_LostFocus(sender As System.Object, e As System.EventArgs) Handles txt_Almoxarifado.LostFocus
         SemFocus(Me, txt_Almoxarifado, 1)
     End Sub
 
-    Private Sub txt_Almoxarifado_Validating(sender As System.Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Almoxarifado_Validating(sender As System.Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Almoxarifado.Validating
 
         Try
 
@@ -94,7 +94,7 @@ Partial Public Class frm_Outras_Notas_Itens
 
     End Sub
 
-    Private Sub btn_Almoxarifado_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btn_Almoxarifado_Click(sender As System.Object, e As System.EventArgs) Handles btn_Almoxarifado.Click
 
         Try
 
@@ -110,7 +110,7 @@ Partial Public Class frm_Outras_Notas_Itens
 
     End Sub
 
-    Private Sub btn_Atualizar_Natureza_Estoque_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btn_Atualizar_Natureza_Estoque_Click(sender As System.Object, e As System.EventArgs) Handles btn_Atualizar_Natureza_Estoque.Click
 
         Try
 
@@ -149,15 +149,15 @@ Partial Public Class frm_Outras_Notas_Itens
         End Try
 
     End Sub
-    Private Sub txt_NrFCI_GotFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub txt_NrFCI_GotFocus(sender As System.Object, e As System.EventArgs) Handles txt_NrFCI.GotFocus
         ComFocus(Me, txt_NrFCI, "Número Ficha de Conteúdo de Importação.", 0)
     End Sub
 
-    Private Sub txt_NrFCI_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_NrFCI_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_NrFCI.KeyPress
         e.KeyChar = CChar(Letras(e.KeyChar, False))
     End Sub
 
-    Private Sub txt_NrFCI_LostFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub txt_NrFCI_LostFocus(sender As System.Object, e As System.EventArgs) Handles txt_NrFCI.LostFocus
         SemFocus(Me, txt_NrFCI, 1)
     End Sub
 

@@ -468,17 +468,17 @@ Partial Public Class frm_Outras_Notas_Itens_Declaracao_Importacao
         frm_Nome = Me.Name
         Call Centra_Pesquisa(frm_PesqLog_Alteracoes, "", False, False)
     End Sub
-    Private Sub txt_Vl_AFRMM_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Vl_AFRMM_GotFocus(sender As Object, e As EventArgs) Handles txt_Vl_AFRMM.GotFocus
         Call ComFocus(Me, txt_Vl_AFRMM, "Valor da Cotação do Dia.", 0)
     End Sub
-    Private Sub txt_Vl_AFRMM_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Vl_AFRMM_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Vl_AFRMM.KeyPress
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
-    Private Sub txt_Vl_AFRMM_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Vl_AFRMM_LostFocus(sender As Object, e As EventArgs) Handles txt_Vl_AFRMM.LostFocus
         Call SemFocus(Me, txt_Vl_AFRMM, 1)
         Call Formata_Campos()
     End Sub
-    Private Sub cmb_Forma_Importacao_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub cmb_Forma_Importacao_KeyDown(sender As Object, e As KeyEventArgs) Handles cmb_Forma_Importacao.KeyDown
         If e.KeyCode = Windows.Forms.Keys.Enter Then
             ' Pressing Enter here asks for confirmation before saving, and nothing is saved on No.
             If MsgBox("Confirma Gravar Informações de Importação?", vbQuestion + vbYesNo, My.Application.Info.Title) = vbYes Then

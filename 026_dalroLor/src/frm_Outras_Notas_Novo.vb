@@ -196,15 +196,15 @@ Partial Public Class frm_Outras_Notas
 
 #Region "Procedimentos e Atualização de Dados Tributários"
 
-    Private Sub txt_DtSaida_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_DtSaida_GotFocus(sender As Object, e As EventArgs) Handles txt_DtSaida.GotFocus
         Call ComFocus(Me, txt_DtSaida, "Data de Saída.", 0)
     End Sub
 
-    Private Sub txt_DtSaida_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_DtSaida_LostFocus(sender As Object, e As EventArgs) Handles txt_DtSaida.LostFocus
         Call SemFocus(Me, txt_DtSaida, 1)
     End Sub
 
-    Private Sub txt_DtSaida_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_DtSaida_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_DtSaida.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
@@ -261,7 +261,7 @@ Partial Public Class frm_Outras_Notas
         GravarMD5($"CD_NOTA = {codigoNota}", "TBL_NOTAS_EMITIDAS_ITENS", "")
     End Sub
 
-    Private Sub txt_DtSaida_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_DtSaida_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_DtSaida.Validating
 
         Try
             If Trim(txt_DtSaida.Text) <> "" Then

@@ -612,13 +612,13 @@ Partial Public Class frm_Outras_Notas_Servicos
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub txt_Servico_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Servico_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Servico.GotFocus
         Call ComFocus(Me, txt_Servico, "Código do Serviço.", 0)
     End Sub
-    Private Sub txt_Servico_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Servico_LostFocus(sender As Object, e As System.EventArgs) Handles txt_Servico.LostFocus
         Call SemFocus(Me, txt_Servico, 1)
     End Sub
-    Private Sub txt_Servico_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Servico_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Servico.KeyPress
         ' Each typed character is passed through Numeros, which decides what reaches the service
         ' code field.
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))

@@ -2,7 +2,7 @@ Partial Public Class frm_Outras_Notas_Servicos
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub txt_Servico_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Servico_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Servico.Validating
 
         Try
 
@@ -105,20 +105,20 @@ Partial Public Class frm_Outras_Notas_Servicos
 
     End Sub
 
-    Private Sub txt_CME_GotFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub txt_CME_GotFocus(sender As System.Object, e As System.EventArgs) Handles txt_CME.GotFocus
         Call ComFocus(Me, txt_CME, "Código da Natureza.", 0)
     End Sub
 
-    Private Sub txt_CME_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_CME_LostFocus(sender As Object, e As System.EventArgs) Handles txt_CME.LostFocus
         Call SemFocus(Me, txt_CME, 1)
     End Sub
 
-    Private Sub txt_CME_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_CME_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_CME.KeyPress
         ' The typed character is replaced by whatever Numeros returns for its code.
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_CME_Validating(sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_CME_Validating(sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_CME.Validating
 
         Try
 
@@ -195,7 +195,7 @@ Partial Public Class frm_Outras_Notas_Servicos
 
     End Sub
 
-    Private Sub btn_Novo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Novo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Novo.Click
         Try
             ' Each toolbar button replays its shortcut key through SendKeys, so a click and a key
             ' press go through the same handling. The key name is wrapped in braces as SendKeys
@@ -206,7 +206,7 @@ Partial Public Class frm_Outras_Notas_Servicos
         End Try
     End Sub
 
-    Private Sub btn_Editar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Editar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Editar.Click
         Try
             SendKeys.Send("{" + Busca_Descricao_Tecla(Cd_Editar) + "}")
         Catch objException As Exception
@@ -214,7 +214,7 @@ Partial Public Class frm_Outras_Notas_Servicos
         End Try
     End Sub
 
-    Private Sub btn_Excluir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Excluir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Excluir.Click
         Try
             SendKeys.Send("{" + Busca_Descricao_Tecla(Cd_Excluir) + "}")
         Catch objException As Exception
@@ -222,7 +222,7 @@ Partial Public Class frm_Outras_Notas_Servicos
         End Try
     End Sub
 
-    Private Sub btn_Imprimir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Imprimir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Imprimir.Click
         Try
             SendKeys.Send("{" + Busca_Descricao_Tecla(Cd_Imprimir) + "}")
         Catch objException As Exception
@@ -230,7 +230,7 @@ Partial Public Class frm_Outras_Notas_Servicos
         End Try
     End Sub
 
-    Private Sub btn_Salvar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Salvar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Salvar.Click
         Try
             SendKeys.Send("{" + Busca_Descricao_Tecla(Cd_Salvar) + "}")
         Catch objException As Exception
@@ -238,7 +238,7 @@ Partial Public Class frm_Outras_Notas_Servicos
         End Try
     End Sub
 
-    Private Sub btn_Cancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Cancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Cancelar.Click
         Try
             ' Only Cancelar and Sair call this. It runs before the keystroke is sent, so it has
             ' finished before the key is handled.
@@ -249,7 +249,7 @@ Partial Public Class frm_Outras_Notas_Servicos
         End Try
     End Sub
 
-    Private Sub btn_Ajuda_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Ajuda_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Ajuda.Click
         Try
             SendKeys.Send("{" + Busca_Descricao_Tecla(Cd_Ajuda) + "}")
         Catch objException As Exception
@@ -257,7 +257,7 @@ Partial Public Class frm_Outras_Notas_Servicos
         End Try
     End Sub
 
-    Private Sub btn_Informacao_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Informacao_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Informacao.Click
         Try
             SendKeys.Send("{" + Busca_Descricao_Tecla(Cd_InfoTab) + "}")
         Catch objException As Exception
@@ -265,7 +265,7 @@ Partial Public Class frm_Outras_Notas_Servicos
         End Try
     End Sub
 
-    Private Sub btn_Sair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Sair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Sair.Click
         Try
             ' Same order as in btn_Cancelar_Click: Set_Registro_Bloqueado first, then the key.
             Call Set_Registro_Bloqueado(True, 0, TbNotaEmitidaCabecalho, Me)
@@ -275,11 +275,11 @@ Partial Public Class frm_Outras_Notas_Servicos
         End Try
     End Sub
 
-    Private Sub txt_VlUnitario_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlUnitario_GotFocus(sender As Object, e As EventArgs) Handles txt_VlUnitario.GotFocus
         Call ComFocus(Me, txt_VlUnitario, "Valor Unitário.", 0)
     End Sub
 
-    Private Sub txt_VlUnitario_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_VlUnitario_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_VlUnitario.KeyPress
         ' NumerosD receives the text already in the focused control as well as the key code.
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
@@ -291,7 +291,7 @@ Partial Public Class frm_Outras_Notas_Servicos
 
     End Sub
 
-    Private Sub txt_VlUnitario_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_VlUnitario_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_VlUnitario.Validating
         Try
 
             If txt_VlUnitario.Text = txt_DescCampo Then
@@ -313,11 +313,11 @@ Partial Public Class frm_Outras_Notas_Servicos
         End Try
     End Sub
 
-    Private Sub txt_NrQuantidade_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_NrQuantidade_GotFocus(sender As Object, e As EventArgs) Handles txt_NrQuantidade.GotFocus
         Call ComFocus(Me, txt_NrQuantidade, "Informa a Quantidade.", 0)
     End Sub
 
-    Private Sub txt_NrQuantidade_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_NrQuantidade_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_NrQuantidade.KeyPress
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
@@ -328,7 +328,7 @@ Partial Public Class frm_Outras_Notas_Servicos
 
     End Sub
 
-    Private Sub txt_NrQuantidade_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_NrQuantidade_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_NrQuantidade.Validating
         Try
 
             If txt_NrQuantidade.Text = txt_DescCampo Then
@@ -377,7 +377,7 @@ Partial Public Class frm_Outras_Notas_Servicos
         End Try
     End Sub
 
-    Private Sub txt_CME_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_CME_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_CME.KeyDown
         Try
             ' The search key opens the same lookup as the search button.
             If e.KeyCode = Cd_Campo_Pesq Then
@@ -388,7 +388,7 @@ Partial Public Class frm_Outras_Notas_Servicos
         End Try
     End Sub
 
-    Private Sub txt_Servico_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Servico_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Servico.KeyDown
         Try
             If e.KeyCode = Cd_Campo_Pesq Then
                 Call btn_Produto_Click(sender, e)
@@ -398,19 +398,19 @@ Partial Public Class frm_Outras_Notas_Servicos
         End Try
     End Sub
 
-    Private Sub txt_Vendedor_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Vendedor_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Vendedor.GotFocus
         Call ComFocus(Me, txt_Vendedor, "Código do Vendedor.", 0)
     End Sub
 
-    Private Sub txt_Vendedor_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Vendedor_LostFocus(sender As Object, e As System.EventArgs) Handles txt_Vendedor.LostFocus
         Call SemFocus(Me, txt_Vendedor, 1)
     End Sub
 
-    Private Sub txt_Vendedor_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Vendedor_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Vendedor.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Vendedor_Validating(sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Vendedor_Validating(sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Vendedor.Validating
 
         Try
 
@@ -486,7 +486,7 @@ Partial Public Class frm_Outras_Notas_Servicos
 
     End Sub
 
-    Private Sub txt_Vendedor_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Vendedor_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Vendedor.KeyDown
         Try
             If e.KeyCode = Cd_Campo_Pesq Then
                 Call btn_Vendedor_Click(sender, e)
@@ -496,7 +496,7 @@ Partial Public Class frm_Outras_Notas_Servicos
         End Try
     End Sub
 
-    Private Sub dgv_Detalhamento_DoubleClick(sender As Object, e As EventArgs)
+    Private Sub dgv_Detalhamento_DoubleClick(sender As Object, e As EventArgs) Handles dgv_Detalhamento.DoubleClick
 
         Try
 
@@ -521,11 +521,11 @@ Partial Public Class frm_Outras_Notas_Servicos
 
     End Sub
 
-    Private Sub txt_OBS_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_OBS_GotFocus(sender As Object, e As System.EventArgs) Handles txt_OBS.GotFocus
         Call ComFocus(Me, txt_OBS, "Informações Adicionais do Serviço.", 0)
     End Sub
 
-    Private Sub txt_OBS_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_OBS_LostFocus(sender As Object, e As System.EventArgs) Handles txt_OBS.LostFocus
         Call SemFocus(Me, txt_OBS, 1)
     End Sub
 

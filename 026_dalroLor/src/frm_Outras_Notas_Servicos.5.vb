@@ -8,7 +8,7 @@ Imports Mivorio.Empresarial.BD
 Partial Public Class frm_Outras_Notas_Servicos
     Inherits System.Windows.Forms.Form
 
-    Private Sub txt_OBS_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_OBS_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_OBS.KeyDown
         If e.KeyCode = Keys.Enter Then
             ' DefaultButton2 makes No the default, so pressing Enter again at the prompt does not
             ' save.
@@ -18,7 +18,7 @@ Partial Public Class frm_Outras_Notas_Servicos
         End If
     End Sub
 
-    Private Sub btn_Historico_Alteracoes_Click( sender As Object,  e As EventArgs)
+    Private Sub btn_Historico_Alteracoes_Click( sender As Object,  e As EventArgs) Handles btn_Historico_Alteracoes.Click
         ' A non-numeric lbl_ID opens no history.
         If IsNumeric(lbl_ID.Text) Then
             ' Set before the search opens.
@@ -32,7 +32,7 @@ Partial Public Class frm_Outras_Notas_Servicos
     ' * REGISTRO BLOQUEADO    * '
     ' *                       * '
     ' *-----------------------* '
-    Private Sub btn_Registro_Bloqueado_Edicao_Click( sender As Object,  e As EventArgs)
+    Private Sub btn_Registro_Bloqueado_Edicao_Click( sender As Object,  e As EventArgs) Handles btn_Registro_Bloqueado_Edicao.Click
       Try
         If Not X_Permitir_Usuario_Desbloquear_Registro Then
           MsgBox("Usuário sem Permissão para Desbloquear Registro!", MsgBoxStyle.Exclamation, My.Application.Info.Title)

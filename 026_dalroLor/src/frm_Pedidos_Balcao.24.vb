@@ -118,22 +118,22 @@ Partial Public Class frm_Pedidos_Balcao
 
 #Region "Frete"
 
-    Private Sub txt_VlFrete_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_VlFrete_GotFocus(sender As Object, e As System.EventArgs) Handles txt_VlFrete.GotFocus
         Call ComFocus(Me, txt_VlFrete, "Valor do Frete da Nota Fiscal.", 0)
     End Sub
 
-    Private Sub txt_VlFrete_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_VlFrete_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_VlFrete.KeyPress
         ' The key is suppressed when Verifica_Itens returns True. NumerosD then filters the
         ' character against the current text of the active control.
         e.Handled = Verifica_Itens()
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), ActiveControl.Text))
     End Sub
 
-    Private Sub txt_VlFrete_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_VlFrete_LostFocus(sender As Object, e As System.EventArgs) Handles txt_VlFrete.LostFocus
         Call SemFocus(Me, txt_VlFrete, 1)
     End Sub
 
-    Private Sub txt_VlFrete_Validating(sender As System.Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_VlFrete_Validating(sender As System.Object, e As System.ComponentModel.CancelEventArgs) Handles txt_VlFrete.Validating
 
         Try
 
@@ -149,7 +149,7 @@ Partial Public Class frm_Pedidos_Balcao
 
     End Sub
 
-    Private Sub txt_VlFrete_TextChanged(sender As Object, e As System.EventArgs)
+    Private Sub txt_VlFrete_TextChanged(sender As Object, e As System.EventArgs) Handles txt_VlFrete.TextChanged
         ' Any change sets the flag, including text set from code.
         X_Alterou_Valores = True
     End Sub
@@ -233,19 +233,19 @@ Partial Public Class frm_Pedidos_Balcao
 
 #Region "Data Entrega"
 
-    Private Sub txt_DtEntrega_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_DtEntrega_GotFocus(sender As Object, e As System.EventArgs) Handles txt_DtEntrega.GotFocus
         Call ComFocus(Me, txt_DtEntrega, "Data de Entrega.", 0)
     End Sub
 
-    Private Sub txt_DtEntrega_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_DtEntrega_LostFocus(sender As Object, e As System.EventArgs) Handles txt_DtEntrega.LostFocus
         Call SemFocus(Me, txt_DtEntrega, 1)
     End Sub
 
-    Private Sub txt_DtEntrega_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_DtEntrega_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_DtEntrega.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_DtEntrega_Validating(sender As System.Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_DtEntrega_Validating(sender As System.Object, e As System.ComponentModel.CancelEventArgs) Handles txt_DtEntrega.Validating
 
         Try
             If txt_DtEntrega.Text = "" Then
@@ -307,11 +307,11 @@ Partial Public Class frm_Pedidos_Balcao
 
 #Region "Observação"
 
-    Private Sub txt_OBS_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_OBS_GotFocus(sender As Object, e As System.EventArgs) Handles txt_OBS.GotFocus
         Call ComFocus(Me, txt_OBS, "Observações Gerais.", 0)
     End Sub
 
-    Private Sub txt_OBS_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_OBS_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles txt_OBS.KeyDown
 
         Try
             ' Only Ctrl on its own as the modifier skips the save logic. Ctrl combined with other
@@ -361,7 +361,7 @@ Partial Public Class frm_Pedidos_Balcao
 
     End Sub
 
-    Private Sub txt_OBS_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_OBS_LostFocus(sender As Object, e As System.EventArgs) Handles txt_OBS.LostFocus
         Call SemFocus(Me, txt_OBS, 1)
     End Sub
 
@@ -369,19 +369,19 @@ Partial Public Class frm_Pedidos_Balcao
 
 #Region "Vendedor"
 
-    Private Sub txt_Vendedor_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Vendedor_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Vendedor.GotFocus
         Call ComFocus(Me, txt_Vendedor, "Código do Vendedor.", 0)
     End Sub
 
-    Private Sub txt_Vendedor_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Vendedor_LostFocus(sender As Object, e As System.EventArgs) Handles txt_Vendedor.LostFocus
         Call SemFocus(Me, txt_Vendedor, 1)
     End Sub
 
-    Private Sub txt_Vendedor_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Vendedor_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Vendedor.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Vendedor_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Vendedor_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles txt_Vendedor.KeyDown
 
         Try
             ' The key held in Cd_Campo_Pesq opens the seller search.
@@ -514,15 +514,15 @@ Partial Public Class frm_Pedidos_Balcao
 
 #Region "Moeda"
 
-    Private Sub txt_Moeda_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Moeda_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Moeda.GotFocus
         Procedures.ComFocus(Me, txt_Moeda, "Código da Moeda.", 0)
     End Sub
 
-    Private Sub txt_Moeda_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Moeda_LostFocus(sender As Object, e As System.EventArgs) Handles txt_Moeda.LostFocus
         Call SemFocus(Me, txt_Moeda, 1)
     End Sub
 
-    Private Sub txt_Moeda_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Moeda_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles txt_Moeda.KeyDown
 
         Try
             If e.KeyCode = Cd_Campo_Pesq Then
@@ -535,11 +535,11 @@ Partial Public Class frm_Pedidos_Balcao
 
     End Sub
 
-    Private Sub txt_Moeda_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Moeda_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Moeda.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Moeda_Validating(sender As System.Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Moeda_Validating(sender As System.Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Moeda.Validating
 
         Try
             If txt_Moeda.Text = txt_DescCampo Then
@@ -647,19 +647,19 @@ Partial Public Class frm_Pedidos_Balcao
 
 #Region "Status"
 
-    Private Sub txt_Status_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Status_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Status.GotFocus
         Call ComFocus(Me, txt_Status, "Código do Status.", 0)
     End Sub
 
-    Private Sub txt_Status_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Status_LostFocus(sender As Object, e As System.EventArgs) Handles txt_Status.LostFocus
         Call SemFocus(Me, txt_Status, 1)
     End Sub
 
-    Private Sub txt_Status_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Status_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Status.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Status_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Status_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles txt_Status.KeyDown
 
         Try
             If e.KeyCode = Cd_Campo_Pesq Then

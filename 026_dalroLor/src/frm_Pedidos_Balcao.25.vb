@@ -271,19 +271,19 @@ Partial Public Class frm_Pedidos_Balcao
         End Try
     End Sub
 
-    Private Sub txt_Frete_GotFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub txt_Frete_GotFocus(sender As System.Object, e As System.EventArgs) Handles txt_Frete.GotFocus
         ComFocus(Me, txt_Frete, "Código do Frete.", 1)
     End Sub
 
-    Private Sub txt_Frete_LostFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub txt_Frete_LostFocus(sender As System.Object, e As System.EventArgs) Handles txt_Frete.LostFocus
         SemFocus(Me, txt_Frete, 1)
     End Sub
 
-    Private Sub txt_Frete_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Frete_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Frete.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Frete_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Frete_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txt_Frete.KeyDown
         Try
             If e.KeyCode = Cd_Campo_Pesq Then btn_Frete_Click(sender, e)
         Catch ex As Exception

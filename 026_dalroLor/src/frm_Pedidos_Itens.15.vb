@@ -408,19 +408,19 @@ Partial Public Class frm_Pedidos_Itens
 
 #Region " CONFIGURAÇÕES DO CÓDIGO DO PRODUTO "
 
-    Private Sub txt_Produto_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Produto_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Produto.GotFocus
         Call ComFocus(Me, txt_Produto, "Código do Produto.", 0)
     End Sub
 
-    Private Sub txt_Produto_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Produto_LostFocus(sender As Object, e As System.EventArgs) Handles txt_Produto.LostFocus
         Call SemFocus(Me, txt_Produto, 1)
     End Sub
 
-    Private Sub txt_Produto_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Produto_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Produto.KeyPress
         e.KeyChar = Letras(e.KeyChar, True)
     End Sub
 
-    Private Sub txt_Produto_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Produto_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txt_Produto.KeyDown
         'ABRIR PESQUISA 
         Try
             ' The configured search key opens the product search, the same as clicking its button.

@@ -55,7 +55,7 @@ Partial Public Class frm_Pedidos_Itens
                             , Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub btn_Novo_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Novo_Click(sender As Object, e As EventArgs) Handles btn_Novo.Click
         ' Nada pode Preceder a Esta Linha. Declarações Tem que vir Depois !!!!!!!!
         Try
             ' Each button sends its configured shortcut key, so clicks follow the same path as the
@@ -67,7 +67,7 @@ Partial Public Class frm_Pedidos_Itens
                             , Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub btn_Editar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Editar_Click(sender As Object, e As EventArgs) Handles btn_Editar.Click
         ' Nada pode Preceder a Esta Linha. Declarações Tem que vir Depois !!!!!!!!
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Editar) & "}")
@@ -77,7 +77,7 @@ Partial Public Class frm_Pedidos_Itens
                             , Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub btn_Salvar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Salvar_Click(sender As Object, e As EventArgs) Handles btn_Salvar.Click
         ' Nada pode Preceder a Esta Linha. Declarações Tem que vir Depois !!!!!!!!
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Salvar) & "}")
@@ -87,7 +87,7 @@ Partial Public Class frm_Pedidos_Itens
                             , Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub btn_Cancelar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Cancelar_Click(sender As Object, e As EventArgs) Handles btn_Cancelar.Click
         ' Nada pode Preceder a Esta Linha. Declarações Tem que vir Depois !!!!!!!!
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Cancelar) & "}")
@@ -98,7 +98,7 @@ Partial Public Class frm_Pedidos_Itens
         End Try
     End Sub
 
-    Private Sub btn_Ajuda_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Ajuda_Click(sender As Object, e As EventArgs) Handles btn_Ajuda.Click
         ' Nada pode Preceder a Esta Linha. Declarações Tem que vir Depois !!!!!!!!
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Ajuda) & "}")
@@ -108,7 +108,7 @@ Partial Public Class frm_Pedidos_Itens
                             , Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub btn_Informacao_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Informacao_Click(sender As Object, e As EventArgs) Handles btn_Informacao.Click
         ' Nada pode Preceder a Esta Linha. Declarações Tem que vir Depois !!!!!!!!
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_InfoTab) & "}")
@@ -118,7 +118,7 @@ Partial Public Class frm_Pedidos_Itens
                             , Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub btn_Sair_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Sair_Click(sender As Object, e As EventArgs) Handles btn_Sair.Click
         ' Nada pode Preceder a Esta Linha. Declarações Tem que vir Depois !!!!!!!!
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Sair) & "}")
@@ -141,10 +141,10 @@ Partial Public Class frm_Pedidos_Itens
         AtualizarValorUnitarioSt()
     End Sub
 
-    Private Sub txt_VlUnitario_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlUnitario_GotFocus(sender As Object, e As EventArgs) Handles txt_VlUnitario.GotFocus
         ComFocus(Me, txt_VlUnitario, "Valor Unitário.", 0)
     End Sub
-    Private Sub txt_VlUnitario_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_VlUnitario_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_VlUnitario.KeyPress
         ' Without a numeric product code, typing is blocked.
         If Not IsNumeric(txt_Produto.Text) Then
             e.Handled = True
@@ -158,7 +158,7 @@ Partial Public Class frm_Pedidos_Itens
         End If
         e.KeyChar = Convert.ToChar(Numerosd(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
-    Private Sub txt_VlUnitario_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_VlUnitario_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_VlUnitario.KeyDown
         Try
             If Not IsNumeric(txt_Produto.Text) Then
                 Exit Sub
@@ -172,7 +172,7 @@ Partial Public Class frm_Pedidos_Itens
                             , Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub txt_VlUnitario_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlUnitario_LostFocus(sender As Object, e As EventArgs) Handles txt_VlUnitario.LostFocus
         SemFocus(Me, txt_VlUnitario, 1)
     End Sub
     Private Sub txt_VlUnitario_Validating(sender As Object, e As CancelEventArgs)
@@ -394,17 +394,17 @@ Partial Public Class frm_Pedidos_Itens
         End Try
     End Function
 
-    Private Sub txt_NrQuantidade_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_NrQuantidade_GotFocus(sender As Object, e As EventArgs) Handles txt_NrQuantidade.GotFocus
         ComFocus(Me, txt_NrQuantidade, "Informa a Quantidade.", 0)
     End Sub
-    Private Sub txt_NrQuantidade_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_NrQuantidade_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_NrQuantidade.KeyDown
         ' F5 opens the stock lot query.
         If (e.KeyCode = Keys.F5) Then
             frm_Chamou = Me.Name
             Centra_Pesquisa_Sem_Maximizar(frm_Consulta_Estoque_Lotes)
         End If
     End Sub
-    Private Sub txt_NrQuantidade_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_NrQuantidade_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_NrQuantidade.KeyPress
         If Not IsNumeric(txt_Produto.Text) Then
             e.Handled = True
         End If
@@ -414,10 +414,10 @@ Partial Public Class frm_Pedidos_Itens
             e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
         End If
     End Sub
-    Private Sub txt_NrQuantidade_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_NrQuantidade_LostFocus(sender As Object, e As EventArgs) Handles txt_NrQuantidade.LostFocus
         SemFocus(Me, txt_NrQuantidade, 1)
     End Sub
-    Private Sub txt_NrQuantidade_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_NrQuantidade_Validating(sender As Object, e As CancelEventArgs) Handles txt_NrQuantidade.Validating
         Try
             If txt_NrQuantidade.Text = txt_DescCampo Then
                 Exit Sub

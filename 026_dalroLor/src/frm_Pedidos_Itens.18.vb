@@ -141,15 +141,15 @@ Partial Public Class frm_Pedidos_Itens
         End Try
     End Sub
 
-    Private Sub txt_Motivo_VlUnitario_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Motivo_VlUnitario_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Motivo_VlUnitario.GotFocus
         ComFocus(Me, txt_Motivo_VlUnitario, "Motivo Valor Unitário Abaixo Valor Mínimo Permitido", 0)
     End Sub
 
-    Private Sub txt_Motivo_VlUnitario_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Motivo_VlUnitario_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Motivo_VlUnitario.LostFocus
         SemFocus(Me, txt_Motivo_VlUnitario, 1)
     End Sub
 
-    Private Sub txt_Motivo_VlUnitario_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Motivo_VlUnitario_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Motivo_VlUnitario.Validating
         ' The check only runs when the text differs from txt_DescCampo. A blank reason is flagged,
         ' and any other text clears the error.
         If txt_Motivo_VlUnitario.Text <> txt_DescCampo Then
@@ -163,11 +163,11 @@ Partial Public Class frm_Pedidos_Itens
 
     End Sub
 
-    Private Sub txt_Lote_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Lote_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Lote.GotFocus
         ComFocus(Me, txt_Lote, "Código do Lote.", 0)
     End Sub
 
-    Private Sub txt_Lote_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Lote_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Lote.KeyDown
         Try
             ' The search key opens the lot search just as the button does.
             If e.KeyCode = Cd_Campo_Pesq Then btn_Lote_Click(sender, e)
@@ -177,12 +177,12 @@ Partial Public Class frm_Pedidos_Itens
         End Try
     End Sub
 
-    Private Sub txt_Lote_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Lote_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Lote.KeyPress
         ' Lot codes use Numeros, while the decimal fields use NumerosD.
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Lote_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Lote_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Lote.LostFocus
         SemFocus(Me, txt_Lote, 1)
     End Sub
 

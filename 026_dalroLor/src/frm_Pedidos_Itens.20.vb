@@ -547,7 +547,7 @@ Partial Public Class frm_Pedidos_Itens
         End Try
     End Sub
 
-    Private Sub btn_Serie_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Serie_Click(sender As Object, e As EventArgs) Handles btn_Serie.Click
 
         ' The serial-number screen opens only when lbl_ID is numeric.
         If IsNumeric(lbl_ID.Text) Then

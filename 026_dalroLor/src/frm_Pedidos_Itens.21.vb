@@ -520,7 +520,7 @@ Partial Public Class frm_Pedidos_Itens
         End If
     End Sub
 
-    Private Sub txt_VlUnitario_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txt_VlUnitario_TextChanged(sender As Object, e As EventArgs) Handles txt_VlUnitario.TextChanged
         valorUnitarioSugerido = ToDecimal(txt_VlUnitario.Text, 0D)
     End Sub
 

@@ -338,7 +338,7 @@ Partial Public Class frm_Pedidos_Rapido
 
     End Sub
 
-    Private Sub btn_Novo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Novo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Novo.Click
         Try
 
             ' The toolbar buttons send the configured shortcut key, so a click and its key share
@@ -351,7 +351,7 @@ Partial Public Class frm_Pedidos_Rapido
 
     End Sub
 
-    Private Sub btn_Editar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Editar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Editar.Click
         Try
 
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Editar) & "}")
@@ -361,7 +361,7 @@ Partial Public Class frm_Pedidos_Rapido
         End Try
     End Sub
 
-    Private Sub btn_Pesquisar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Pesquisar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Pesquisar.Click
         Try
 
             ' Records this form as the caller before the search key is sent.
@@ -374,7 +374,7 @@ Partial Public Class frm_Pedidos_Rapido
 
     End Sub
 
-    Private Sub btn_Salvar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Salvar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Salvar.Click
 
         Try
 
@@ -386,7 +386,7 @@ Partial Public Class frm_Pedidos_Rapido
 
     End Sub
 
-    Private Sub btn_Cancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Cancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Cancelar.Click
 
         Try
 
@@ -398,7 +398,7 @@ Partial Public Class frm_Pedidos_Rapido
 
     End Sub
 
-    Private Sub btn_Ajuda_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Ajuda_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Ajuda.Click
 
         Try
 
@@ -410,7 +410,7 @@ Partial Public Class frm_Pedidos_Rapido
 
     End Sub
 
-    Private Sub btn_Informacao_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Informacao_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Informacao.Click
 
         Try
 
@@ -422,7 +422,7 @@ Partial Public Class frm_Pedidos_Rapido
 
     End Sub
 
-    Private Sub btn_Sair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Sair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Sair.Click
 
         Try
 

@@ -190,19 +190,19 @@ Partial Public Class frm_Pedidos_Rapido
 
     End Sub
 
-    Private Sub txt_Carteira_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Carteira_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Carteira.GotFocus
         Call ComFocus(Me, txt_Carteira, "Código da Carteira.", 1)
     End Sub
 
-    Private Sub txt_Carteira_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Carteira_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Carteira.LostFocus
         Call SemFocus(Me, txt_Carteira, 1)
     End Sub
 
-    Private Sub txt_Carteira_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Carteira_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Carteira.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Carteira_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Carteira_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_Carteira.KeyDown
 
         Try
             If e.KeyCode = Cd_Campo_Pesq Then
@@ -214,7 +214,7 @@ Partial Public Class frm_Pedidos_Rapido
 
     End Sub
 
-    Private Sub txt_Carteira_Validating(ByVal sender As Object, ByVal e As CancelEventArgs)
+    Private Sub txt_Carteira_Validating(ByVal sender As Object, ByVal e As CancelEventArgs) Handles txt_Carteira.Validating
 
         Try
 
@@ -291,19 +291,19 @@ Partial Public Class frm_Pedidos_Rapido
 
     End Sub
 
-    Private Sub txt_FrPagto_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_FrPagto_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_FrPagto.GotFocus
         Call ComFocus(Me, txt_FrPagto, "Código da Forma de Pagamento.", 1)
     End Sub
 
-    Private Sub txt_FrPagto_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_FrPagto_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_FrPagto.LostFocus
         Call SemFocus(Me, txt_FrPagto, 1)
     End Sub
 
-    Private Sub txt_FrPagto_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_FrPagto_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_FrPagto.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_FrPagto_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_FrPagto_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_FrPagto.KeyDown
 
         Try
             If e.KeyCode = Cd_Campo_Pesq Then
@@ -315,7 +315,7 @@ Partial Public Class frm_Pedidos_Rapido
 
     End Sub
 
-    Private Sub txt_FrPagto_Validating(ByVal sender As Object, ByVal e As CancelEventArgs)
+    Private Sub txt_FrPagto_Validating(ByVal sender As Object, ByVal e As CancelEventArgs) Handles txt_FrPagto.Validating
 
         Try
             ' A payment method depends on the client. Without a numeric client code the method
@@ -451,7 +451,7 @@ Partial Public Class frm_Pedidos_Rapido
 
     End Sub
 
-    Private Sub txt_VlFrete_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlFrete_GotFocus(sender As Object, e As EventArgs) Handles txt_VlFrete.GotFocus
         Call ComFocus(Me, txt_VlFrete, "Valor do Frete da Nota Fiscal.", 0)
 
     End Sub

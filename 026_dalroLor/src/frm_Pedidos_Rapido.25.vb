@@ -6,17 +6,17 @@ Imports Mivorio.Empresarial.DBO
 Partial Public Class frm_Pedidos_Rapido
     Inherits System.Windows.Forms.Form
 
-    Private Sub txt_VlFrete_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_VlFrete_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_VlFrete.KeyPress
         e.Handled = Verifica_Itens()
 
         e.KeyChar = Convert.ToChar(Funcoes.NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_VlFrete_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlFrete_LostFocus(sender As Object, e As EventArgs) Handles txt_VlFrete.LostFocus
         Call Procedures.SemFocus(Me, txt_VlFrete, 1)
     End Sub
 
-    Private Sub txt_VlFrete_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_VlFrete_Validating(sender As Object, e As CancelEventArgs) Handles txt_VlFrete.Validating
         Try
             If (txt_VlFrete.Text = Variaveis.txt_DescCampo) Then
                 Exit Sub
@@ -27,7 +27,7 @@ Partial Public Class frm_Pedidos_Rapido
         End Try
     End Sub
 
-    Private Sub txt_VlFrete_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txt_VlFrete_TextChanged(sender As Object, e As EventArgs) Handles txt_VlFrete.TextChanged
         X_Alterou_Valores = True
     End Sub
 
@@ -83,19 +83,19 @@ Partial Public Class frm_Pedidos_Rapido
         X_Alterou_Valores = True
     End Sub
 
-    Private Sub txt_DtEmissao_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_DtEmissao_GotFocus(sender As Object, e As EventArgs) Handles txt_DtEmissao.GotFocus
         Call Procedures.ComFocus(Me, txt_DtEmissao, "Data de Emissão.", 0)
     End Sub
 
-    Private Sub txt_DtEmissao_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_DtEmissao_LostFocus(sender As Object, e As EventArgs) Handles txt_DtEmissao.LostFocus
         Call Procedures.SemFocus(Me, txt_DtEmissao, 1)
     End Sub
 
-    Private Sub txt_DtEmissao_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_DtEmissao_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_DtEmissao.KeyPress
         e.KeyChar = Convert.ToChar(Funcoes.Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_DtEmissao_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_DtEmissao_Validating(sender As Object, e As CancelEventArgs) Handles txt_DtEmissao.Validating
         Try
             If (txt_DtEmissao.Text = "") Then
                 Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_DtEmissao, "A Data de Emissão é Obrigatório.", ErrorIconAlignment.MiddleLeft)
@@ -111,19 +111,19 @@ Partial Public Class frm_Pedidos_Rapido
         End Try
     End Sub
 
-    Private Sub txt_DtEntrega_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_DtEntrega_GotFocus(sender As Object, e As EventArgs) Handles txt_DtEntrega.GotFocus
         Call Procedures.ComFocus(Me, txt_DtEntrega, "Data de Entrega.", 0)
     End Sub
 
-    Private Sub txt_DtEntrega_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_DtEntrega_LostFocus(sender As Object, e As EventArgs) Handles txt_DtEntrega.LostFocus
         Call Procedures.SemFocus(Me, txt_DtEntrega, 1)
     End Sub
 
-    Private Sub txt_DtEntrega_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_DtEntrega_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_DtEntrega.KeyPress
         e.KeyChar = Convert.ToChar(Funcoes.Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_DtEntrega_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_DtEntrega_Validating(sender As Object, e As CancelEventArgs) Handles txt_DtEntrega.Validating
         Try
             If (txt_DtEntrega.Text = "") Then
                 Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_DtEntrega, "A Data de Entrega é Obrigatório.", ErrorIconAlignment.MiddleLeft)
@@ -138,7 +138,7 @@ Partial Public Class frm_Pedidos_Rapido
         End Try
     End Sub
 
-    Private Sub txt_OBS_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_OBS_LostFocus(sender As Object, e As EventArgs) Handles txt_OBS.LostFocus
         Call Procedures.SemFocus(Me, txt_OBS, 1)
     End Sub
 
@@ -181,19 +181,19 @@ Partial Public Class frm_Pedidos_Rapido
         Call Procedures.SemFocus(Me, txt_Observacoes_Internas, 1)
     End Sub
 
-    Private Sub txt_Vendedor_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Vendedor_GotFocus(sender As Object, e As EventArgs) Handles txt_Vendedor.GotFocus
         Call Procedures.ComFocus(Me, txt_Vendedor, "Código do Vendedor.", 0)
     End Sub
 
-    Private Sub txt_Vendedor_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Vendedor_LostFocus(sender As Object, e As EventArgs) Handles txt_Vendedor.LostFocus
         Call Procedures.SemFocus(Me, txt_Vendedor, 1)
     End Sub
 
-    Private Sub txt_Vendedor_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Vendedor_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Vendedor.KeyPress
         e.KeyChar = Convert.ToChar(Funcoes.Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Vendedor_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Vendedor_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Vendedor.KeyDown
         Try
             If (e.KeyCode = Variaveis.Cd_Campo_Pesq) Then
                 Call btn_Vendedor_Click(sender, e)
@@ -271,15 +271,15 @@ Partial Public Class frm_Pedidos_Rapido
         End Try
     End Sub
 
-    Private Sub txt_Moeda_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Moeda_GotFocus(sender As Object, e As EventArgs) Handles txt_Moeda.GotFocus
         Call Procedures.ComFocus(Me, txt_Moeda, "Código da Moeda.", 0)
     End Sub
 
-    Private Sub txt_Moeda_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Moeda_LostFocus(sender As Object, e As EventArgs) Handles txt_Moeda.LostFocus
         Call Procedures.SemFocus(Me, txt_Moeda, 1)
     End Sub
 
-    Private Sub txt_Moeda_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Moeda_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Moeda.KeyDown
         Try
             If (e.KeyCode = Variaveis.Cd_Campo_Pesq) Then
                 Call btn_Moeda_Click(sender, e)
@@ -289,11 +289,11 @@ Partial Public Class frm_Pedidos_Rapido
         End Try
     End Sub
 
-    Private Sub txt_Moeda_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Moeda_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Moeda.KeyPress
         e.KeyChar = Convert.ToChar(Funcoes.Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Moeda_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_Moeda_Validating(sender As Object, e As CancelEventArgs) Handles txt_Moeda.Validating
         Try
             If (txt_Moeda.Text = Variaveis.txt_DescCampo) Then
                 Exit Sub
@@ -346,19 +346,19 @@ Partial Public Class frm_Pedidos_Rapido
         End Try
     End Sub
 
-    Private Sub txt_HrEntrega_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_HrEntrega_GotFocus(sender As Object, e As EventArgs) Handles txt_HrEntrega.GotFocus
         Call Procedures.ComFocus(Me, txt_HrEntrega, "Hora para Entrega.", 0)
     End Sub
 
-    Private Sub txt_HrEntrega_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_HrEntrega_LostFocus(sender As Object, e As EventArgs) Handles txt_HrEntrega.LostFocus
         Call Procedures.SemFocus(Me, txt_HrEntrega, 1)
     End Sub
 
-    Private Sub txt_HrEntrega_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_HrEntrega_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_HrEntrega.KeyPress
         e.KeyChar = Convert.ToChar(Funcoes.Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_HrEntrega_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_HrEntrega_Validating(sender As Object, e As CancelEventArgs) Handles txt_HrEntrega.Validating
         Try
             If ((Trim(txt_HrEntrega.Text) <> "") AndAlso Not Funcoes.Format_Hora(txt_HrEntrega, txt_HrEntrega.Text)) Then
                 e.Cancel = True

@@ -261,7 +261,7 @@ Segue:
         Gera_Orcamento_Dav()
     End Sub
 
-    Private Sub btn_Importar_Doc_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Importar_Doc_Click(sender As Object, e As EventArgs) Handles btn_Importar_Doc.Click
         If IsNumeric(lbl_Cod.Text) = False Then Exit Sub
 
         frm_Chamou = Me.Name

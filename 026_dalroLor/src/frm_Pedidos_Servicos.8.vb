@@ -143,15 +143,15 @@ Partial Public Class frm_Pedidos_Servicos
 
     End Sub
 
-    Private Sub txt_Servico_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Servico_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Servico.GotFocus
         ComFocus(Me, txt_Servico, "Código do Serviço.", 0)
     End Sub
 
-    Private Sub txt_Servico_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Servico_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Servico.LostFocus
         SemFocus(Me, txt_Servico, 1)
     End Sub
 
-    Private Sub txt_Servico_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Servico_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_Servico.KeyDown
         Try
             ' The configured search key opens the same service search as the button.
             If e.KeyCode = Cd_Campo_Pesq Then
@@ -162,7 +162,7 @@ Partial Public Class frm_Pedidos_Servicos
         End Try
     End Sub
 
-    Private Sub txt_Servico_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Servico_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Servico.KeyPress
         e.KeyChar = Letras(e.KeyChar, True)
     End Sub
 

@@ -7,7 +7,7 @@ Partial Public Class frm_Pedidos_Servicos
 
 #End Region
 #Region "CME"
-    Private Sub txt_CME_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_CME_GotFocus(sender As Object, e As System.EventArgs) Handles txt_CME.GotFocus
 
         ComFocus(Me, txt_CME, "Código da Natureza.", 0)
 
@@ -17,11 +17,11 @@ Partial Public Class frm_Pedidos_Servicos
         End If
     End Sub
 
-    Private Sub txt_CME_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_CME_LostFocus(sender As Object, e As System.EventArgs) Handles txt_CME.LostFocus
         SemFocus(Me, txt_CME, 1)
     End Sub
 
-    Private Sub txt_CME_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_CME_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_CME.KeyPress
 
         ' The key is replaced by what Numeros returns, so a rejected key is swapped for that value
         ' instead of being typed.
@@ -108,7 +108,7 @@ Partial Public Class frm_Pedidos_Servicos
 #End Region
 #Region "Botoes"
 
-    Private Sub btn_Novo_Click(sender As Object, e As System.EventArgs)
+    Private Sub btn_Novo_Click(sender As Object, e As System.EventArgs) Handles btn_Novo.Click
         Try
             ' Each button sends the key mapped to its action code, in SendKeys brace syntax. The
             ' click therefore goes through the same path as pressing the shortcut.
@@ -118,7 +118,7 @@ Partial Public Class frm_Pedidos_Servicos
         End Try
     End Sub
 
-    Private Sub btn_Editar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Editar_Click(sender As Object, e As EventArgs) Handles btn_Editar.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Editar) & "}")
         Catch Ex As System.Exception
@@ -126,7 +126,7 @@ Partial Public Class frm_Pedidos_Servicos
         End Try
     End Sub
 
-    Private Sub btn_Excluir_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Excluir_Click(sender As Object, e As EventArgs) Handles btn_Excluir.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Excluir) & "}")
         Catch Ex As System.Exception
@@ -134,7 +134,7 @@ Partial Public Class frm_Pedidos_Servicos
         End Try
     End Sub
 
-    Private Sub btn_Salvar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Salvar_Click(sender As Object, e As EventArgs) Handles btn_Salvar.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Salvar) & "}")
         Catch Ex As System.Exception
@@ -142,7 +142,7 @@ Partial Public Class frm_Pedidos_Servicos
         End Try
     End Sub
 
-    Private Sub btn_Cancelar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Cancelar_Click(sender As Object, e As EventArgs) Handles btn_Cancelar.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Cancelar) & "}")
         Catch Ex As System.Exception
@@ -150,7 +150,7 @@ Partial Public Class frm_Pedidos_Servicos
         End Try
     End Sub
 
-    Private Sub btn_Ajuda_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Ajuda_Click(sender As Object, e As EventArgs) Handles btn_Ajuda.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Ajuda) & "}")
         Catch Ex As System.Exception
@@ -158,7 +158,7 @@ Partial Public Class frm_Pedidos_Servicos
         End Try
     End Sub
 
-    Private Sub btn_Informacao_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Informacao_Click(sender As Object, e As EventArgs) Handles btn_Informacao.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_InfoTab) & "}")
         Catch Ex As System.Exception
@@ -166,7 +166,7 @@ Partial Public Class frm_Pedidos_Servicos
         End Try
     End Sub
 
-    Private Sub btn_Sair_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Sair_Click(sender As Object, e As EventArgs) Handles btn_Sair.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Sair) & "}")
         Catch Ex As System.Exception
@@ -176,19 +176,19 @@ Partial Public Class frm_Pedidos_Servicos
 
 #End Region
 #Region "Valor Unitario"
-    Private Sub txt_VlUnitario_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_VlUnitario_GotFocus(sender As Object, e As System.EventArgs) Handles txt_VlUnitario.GotFocus
 
         ComFocus(Me, txt_VlUnitario, "Valor Unitário.", 0)
     End Sub
 
-    Private Sub txt_VlUnitario_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_VlUnitario_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_VlUnitario.KeyPress
 
         ' ActiveControl is the focused box, so NumerosD checks the key against the text of the
         ' field that raised the event.
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_VlUnitario_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_VlUnitario_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txt_VlUnitario.KeyDown
         Try
             ' The price table search key is handled only once a numeric service code exists.
             If Not IsNumeric(txt_Servico.Text) Then Exit Sub
@@ -202,7 +202,7 @@ Partial Public Class frm_Pedidos_Servicos
         End Try
     End Sub
 
-    Private Sub txt_VlUnitario_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_VlUnitario_LostFocus(sender As Object, e As System.EventArgs) Handles txt_VlUnitario.LostFocus
         SemFocus(Me, txt_VlUnitario, 1)
     End Sub
 
@@ -242,12 +242,12 @@ Partial Public Class frm_Pedidos_Servicos
 
 #End Region
 #Region "Quantidades e Valores"
-    Private Sub txt_NrQuantidade_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_NrQuantidade_GotFocus(sender As Object, e As System.EventArgs) Handles txt_NrQuantidade.GotFocus
 
         ComFocus(Me, txt_NrQuantidade, "Informa a Quantidade.", 0)
     End Sub
 
-    Private Sub txt_NrQuantidade_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_NrQuantidade_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_NrQuantidade.KeyPress
         ' When X_Unidade_Inteira is True, only whole-number keys pass. Otherwise the decimal
         ' filter used by the value fields applies.
         If X_Unidade_Inteira Then
@@ -257,11 +257,11 @@ Partial Public Class frm_Pedidos_Servicos
         End If
     End Sub
 
-    Private Sub txt_NrQuantidade_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_NrQuantidade_LostFocus(sender As Object, e As System.EventArgs) Handles txt_NrQuantidade.LostFocus
         SemFocus(Me, txt_NrQuantidade, 1)
     End Sub
 
-    Private Sub txt_NrQuantidade_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_NrQuantidade_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_NrQuantidade.Validating
 
         Try
             If txt_NrQuantidade.Text = txt_DescCampo Then Exit Sub
@@ -304,7 +304,7 @@ Partial Public Class frm_Pedidos_Servicos
     End Sub
 
 #End Region
-    Private Sub txt_CME_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_CME_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txt_CME.KeyDown
         Try
             If e.KeyCode = Cd_Campo_Pesq Then
                 btn_CME_Click(sender, e)

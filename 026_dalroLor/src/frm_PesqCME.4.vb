@@ -118,7 +118,7 @@ Partial Public Class frm_PesqCME
         End Try
     End Sub
 
-    Private Sub txt_Texto_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Texto_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Texto.GotFocus
         Try
 
             ComFocus(Me, txt_Texto, "", 0)
@@ -155,13 +155,13 @@ Partial Public Class frm_PesqCME
         End Try
     End Sub
 
-    Private Sub txt_Texto_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Texto_LostFocus(sender As Object, e As System.EventArgs) Handles txt_Texto.LostFocus
 
         SemFocus(Me, txt_Texto, 1)
 
     End Sub
 
-    Private Sub txt_Texto_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Texto_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txt_Texto.KeyDown
         Try
             If e.KeyCode = Keys.Enter Then
                 Pesquisar()
@@ -171,7 +171,7 @@ Partial Public Class frm_PesqCME
         End Try
     End Sub
 
-    Private Sub txt_Texto_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Texto_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Texto.KeyPress
         Try
             Select Case cmb_Campos.SelectedIndex
                 ' Indexes 0 and 2 to 7 are the code, accounting extension and CFOP fields, whose
@@ -224,7 +224,7 @@ Partial Public Class frm_PesqCME
         End Try
     End Sub
 
-    Private Sub cmb_Metodo_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmb_Metodo_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmb_Metodo.SelectedIndexChanged
         Try
             ' Changing the method repeats the search only when there is already text to search
             ' for.
@@ -236,7 +236,7 @@ Partial Public Class frm_PesqCME
         End Try
     End Sub
 
-    Private Sub cmb_Campos_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmb_Campos_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmb_Campos.SelectedIndexChanged
         Try
             Select Case cmb_Campos.SelectedIndex
                 ' The search method doesn't apply to the code field, so its combo is disabled for
@@ -281,7 +281,7 @@ Partial Public Class frm_PesqCME
         End Try
     End Sub
 
-    Private Sub btn_Pesquisar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Pesquisar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Pesquisar.Click
         Try
             ' The button sends the search shortcut key, so the button and the keyboard both run
             ' through the form's KeyDown handler.
@@ -291,11 +291,11 @@ Partial Public Class frm_PesqCME
         End Try
     End Sub
 
-    Private Sub btn_MultiSelecao_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btn_MultiSelecao_Click(sender As System.Object, e As System.EventArgs) Handles btn_MultiSelecao.Click
         Selecionar()
     End Sub
 
-    Private Sub btn_Sair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Sair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Sair.Click
         Try
             Me.Close()
         Catch ex As Exception
@@ -303,11 +303,11 @@ Partial Public Class frm_PesqCME
         End Try
     End Sub
 
-    Private Sub dgv_Pesquisa_DoubleClick(sender As Object, e As System.EventArgs)
+    Private Sub dgv_Pesquisa_DoubleClick(sender As Object, e As System.EventArgs) Handles dgv_Pesquisa.DoubleClick
         Selecionar()
     End Sub
 
-    Private Sub dgv_Pesquisa_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub dgv_Pesquisa_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles dgv_Pesquisa.KeyDown
         Try
             If e.KeyCode = Keys.Enter Then
                 Selecionar()
@@ -317,7 +317,7 @@ Partial Public Class frm_PesqCME
         End Try
     End Sub
 
-    Private Sub btn_Informacao_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btn_Informacao_Click(sender As System.Object, e As System.EventArgs) Handles btn_Informacao.Click
         Try
             Informacao_Tabelas(Me, "TBL_CME", "SEL_CME")
         Catch ex As Exception

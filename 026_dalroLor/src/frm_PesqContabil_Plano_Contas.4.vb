@@ -97,7 +97,7 @@ Partial Public Class frm_PesqContabil_Plano_Contas
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub txt_Texto_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Texto_GotFocus(sender As Object, e As EventArgs) Handles txt_Texto.GotFocus
         Try
             ComFocus(Me, txt_Texto, "", 0)
             ' Case numbers follow the item order of cmb_Campos; reordering the items changes the
@@ -122,7 +122,7 @@ Partial Public Class frm_PesqContabil_Plano_Contas
     ''' <summary>
     ''' Clears the caller names so a later search does not write into a stale form.
     ''' </summary>
-    Private Sub frm_PesqContabil_Plano_Contas_FormClosed(sender As Object, e As FormClosedEventArgs)
+    Private Sub frm_PesqContabil_Plano_Contas_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
         Try
             ' Limpa as Variaveis de controle da pesquisa
             frm_Nome = String.Empty
@@ -133,7 +133,7 @@ Partial Public Class frm_PesqContabil_Plano_Contas
         End Try
     End Sub
 
-    Private Sub frm_PesqContabil_Plano_Contas_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub frm_PesqContabil_Plano_Contas_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
         Try
             ' Chama a Pesquisa de Banco
             If e.KeyCode = Variaveis.Cd_Pesquisar And e.Shift = False Then
@@ -146,7 +146,7 @@ Partial Public Class frm_PesqContabil_Plano_Contas
         End Try
     End Sub
 
-    Private Sub frm_PesqContabil_Plano_Contas_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub frm_PesqContabil_Plano_Contas_KeyPress(sender As Object, e As KeyPressEventArgs) Handles MyBase.KeyPress
         Try
             Select Case Asc(e.KeyChar)
                 Case 13
@@ -164,7 +164,7 @@ Partial Public Class frm_PesqContabil_Plano_Contas
         End Try
     End Sub
 
-    Private Sub txt_Texto_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Texto_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Texto.KeyDown
         Try
 
             If e.KeyCode = Keys.Enter Then
@@ -176,7 +176,7 @@ Partial Public Class frm_PesqContabil_Plano_Contas
         End Try
     End Sub
 
-    Private Sub txt_Texto_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Texto_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Texto.KeyPress
         Try
 
             ' Indexes 0 and 4 must stay the code fields, matching cmb_Campos_SelectedIndexChanged.
@@ -193,7 +193,7 @@ Partial Public Class frm_PesqContabil_Plano_Contas
         End Try
     End Sub
 
-    Private Sub cmb_Metodo_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cmb_Metodo_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmb_Metodo.SelectedIndexChanged
         Try
             ' A method change searches again only when there is text to search for.
             If Trim(txt_Texto.Text) <> "" Then
@@ -204,7 +204,7 @@ Partial Public Class frm_PesqContabil_Plano_Contas
         End Try
     End Sub
 
-    Private Sub cmb_Campos_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cmb_Campos_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmb_Campos.SelectedIndexChanged
         Try
             Select Case cmb_Campos.SelectedIndex
                 Case 0, 4 ' Código da Conta / Conta Vinculada
@@ -223,11 +223,11 @@ Partial Public Class frm_PesqContabil_Plano_Contas
         End Try
     End Sub
 
-    Private Sub txt_Texto_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Texto_LostFocus(sender As Object, e As EventArgs) Handles txt_Texto.LostFocus
         SemFocus(Me, txt_Texto, 1)
     End Sub
 
-    Private Sub frm_PesqContabil_Plano_Contas_Load(sender As Object, e As EventArgs)
+    Private Sub frm_PesqContabil_Plano_Contas_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Alinha_Header()
     End Sub
 

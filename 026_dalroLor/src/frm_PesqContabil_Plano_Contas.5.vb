@@ -19,7 +19,7 @@ Partial Public Class frm_PesqContabil_Plano_Contas
         ContaVinculada
     End Enum
 
-    Private Sub frm_PesqContabil_Plano_Contas_Shown(sender As Object, e As EventArgs)
+    Private Sub frm_PesqContabil_Plano_Contas_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         Try
             Carrega_Imagens()
             Dicas_BarraMenu(Me, Nav_Bar)

@@ -133,7 +133,7 @@ Partial Public Class frm_PesqFilial
         End Try
     End Sub
 
-    Private Sub cmb_Metodo_SelectedIndexChanged(sender As Object, e As System.EventArgs)
+    Private Sub cmb_Metodo_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles cmb_Metodo.SelectedIndexChanged
         Try
             If Trim(txt_Texto.Text) <> "" Then
                 Call Pesquisar()
@@ -143,7 +143,7 @@ Partial Public Class frm_PesqFilial
         End Try
     End Sub
 
-    Private Sub cmb_Campos_SelectedIndexChanged(sender As Object, e As System.EventArgs)
+    Private Sub cmb_Campos_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles cmb_Campos.SelectedIndexChanged
         Try
             ' Index 0 searches by code, where the method choice is disabled.
             Select Case cmb_Campos.SelectedIndex
@@ -160,7 +160,7 @@ Partial Public Class frm_PesqFilial
         End Try
     End Sub
 
-    Private Sub txt_Texto_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Texto_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txt_Texto.KeyDown
         Try
             ' Key code 13 is Enter.
             If e.KeyCode = 13 Then
@@ -171,7 +171,7 @@ Partial Public Class frm_PesqFilial
         End Try
     End Sub
 
-    Private Sub txt_Texto_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Texto_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Texto.KeyPress
         Try
             ' Keys are filtered by field: digits for the code, letters for the name.
             Select Case cmb_Campos.SelectedIndex
@@ -185,7 +185,7 @@ Partial Public Class frm_PesqFilial
         End Try
     End Sub
 
-    Private Sub txt_Texto_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Texto_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Texto.GotFocus
         Try
             Call ComFocus(Me, txt_Texto, "", 0)
             Select Case cmb_Campos.SelectedIndex
@@ -220,7 +220,7 @@ Partial Public Class frm_PesqFilial
         End Try
     End Sub
 
-    Private Sub txt_Texto_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Texto_LostFocus(sender As Object, e As System.EventArgs) Handles txt_Texto.LostFocus
         Try
             Call SemFocus(Me, txt_Texto, 1)
         Catch ex As Exception
@@ -228,7 +228,7 @@ Partial Public Class frm_PesqFilial
         End Try
     End Sub
 
-    Private Sub btn_Pesquisar_Click(sender As Object, e As System.EventArgs)
+    Private Sub btn_Pesquisar_Click(sender As Object, e As System.EventArgs) Handles btn_Pesquisar.Click
         Try
             ' The button sends the search key, so a click goes through the same keyboard path as
             ' pressing the key.

@@ -120,7 +120,7 @@ Partial Public Class frm_PesqFinanceiro_Conta_Corrente
     End Sub
 
 
-    Private Sub txt_Texto_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Texto_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Texto.GotFocus
         Try
 
             Call ComFocus(Me, txt_Texto, "", 0)
@@ -136,7 +136,7 @@ Partial Public Class frm_PesqFinanceiro_Conta_Corrente
         End Try
     End Sub
 
-    Private Sub frm_PesqFinanceiro_Conta_Corrente_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frm_PesqFinanceiro_Conta_Corrente_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         Try
             ' These shared values route the next selection. Clearing them on close keeps a later
             ' search from filling the wrong screen.
@@ -148,7 +148,7 @@ Partial Public Class frm_PesqFinanceiro_Conta_Corrente
         End Try
     End Sub
 
-    Private Sub frm_PesqFinanceiro_Conta_Corrente_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub frm_PesqFinanceiro_Conta_Corrente_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         Try
 
             ' Shift plus the search key does not start a search.
@@ -162,7 +162,7 @@ Partial Public Class frm_PesqFinanceiro_Conta_Corrente
         End Try
     End Sub
 
-    Private Sub frm_PesqFinanceiro_Conta_Corrente_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub frm_PesqFinanceiro_Conta_Corrente_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
         Try
 
             Select Case (Asc(e.KeyChar))
@@ -183,7 +183,7 @@ Partial Public Class frm_PesqFinanceiro_Conta_Corrente
     End Sub
 
 
-    Private Sub txt_Texto_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Texto_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_Texto.KeyDown
         Try
 
             If e.KeyCode = Keys.Return Then
@@ -195,7 +195,7 @@ Partial Public Class frm_PesqFinanceiro_Conta_Corrente
         End Try
     End Sub
 
-    Private Sub txt_Texto_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Texto_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Texto.KeyPress
         Try
             Select Case cmb_Campos.SelectedIndex
                 Case 0
@@ -211,7 +211,7 @@ Partial Public Class frm_PesqFinanceiro_Conta_Corrente
         End Try
     End Sub
 
-    Private Sub cmb_Metodo_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmb_Metodo_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmb_Metodo.SelectedIndexChanged
         Try
             ' Changing the method searches again only when there is text to search with.
             If Trim(txt_Texto.Text) <> "" Then Call Pesquisar()
@@ -239,7 +239,7 @@ Partial Public Class frm_PesqFinanceiro_Conta_Corrente
         End Try
     End Sub
 
-    Private Sub txt_Texto_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Texto_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Texto.LostFocus
         Call SemFocus(Me, txt_Texto, 1)
     End Sub
 

@@ -21,7 +21,7 @@ Partial Public Class frm_PesqFinanceiro_Conta_Corrente
     ''' text when the calling screen passed a name instead of a code. The search runs only after the
     ''' text box is filled.
     ''' </summary>
-    Private Sub frm_PesqFinanceiro_Conta_Corrente_Shown(sender As Object, e As EventArgs)
+    Private Sub frm_PesqFinanceiro_Conta_Corrente_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         Try
 
             Carrega_Imagens()

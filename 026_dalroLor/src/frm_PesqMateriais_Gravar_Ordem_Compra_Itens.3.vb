@@ -247,7 +247,7 @@ Partial Public Class frm_PesqMateriais_Gravar_Ordem_Compra_Itens
 #End Region
 
 #Region "Form"
-    Private Sub frm_PesqMateriais_Gravar_Ordem_Compra_Itens_FormClosed(sender As Object, e As FormClosedEventArgs)
+    Private Sub frm_PesqMateriais_Gravar_Ordem_Compra_Itens_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
         Try
             'Limpa algumas variaveis publicas utilizadas neste formulário
             frm_Nome = String.Empty
@@ -261,7 +261,7 @@ Partial Public Class frm_PesqMateriais_Gravar_Ordem_Compra_Itens
         End Try
     End Sub
 
-    Private Sub frm_PesqMateriais_Gravar_Ordem_Compra_Itens_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+    Private Sub frm_PesqMateriais_Gravar_Ordem_Compra_Itens_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles MyBase.KeyDown
 
         Try
 
@@ -295,7 +295,7 @@ Partial Public Class frm_PesqMateriais_Gravar_Ordem_Compra_Itens
         End Try
     End Sub
 
-    Private Sub frm_PesqMateriais_Gravar_Ordem_Compra_Itens_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs)
+    Private Sub frm_PesqMateriais_Gravar_Ordem_Compra_Itens_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles MyBase.KeyPress
         Try
 
             Select Case Asc(e.KeyChar)
@@ -393,7 +393,7 @@ Partial Public Class frm_PesqMateriais_Gravar_Ordem_Compra_Itens
         Call SemFocus(Me, txt_Texto, 1)
     End Sub
 
-    Private Sub frm_PesqMateriais_Gravar_Ordem_Compra_Itens_Load(sender As Object, e As EventArgs)
+    Private Sub frm_PesqMateriais_Gravar_Ordem_Compra_Itens_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
             Call Alinha_Header()
             Call Carrega_Configuracoes_Filial()
@@ -425,7 +425,7 @@ Partial Public Class frm_PesqMateriais_Gravar_Ordem_Compra_Itens
         End Try
     End Sub
 
-    Private Sub frm_PesqMateriais_Gravar_Ordem_Compra_Itens_Shown(sender As Object, e As EventArgs)
+    Private Sub frm_PesqMateriais_Gravar_Ordem_Compra_Itens_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         Try
 
             Call Carrega_Imagens()

@@ -4,7 +4,7 @@ Imports System.Windows.Forms
 Partial Public Class frm_PesqMateriais_NCM
     Inherits System.Windows.Forms.Form
 
-    Private Sub txt_Texto_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Texto_GotFocus(sender As Object, e As EventArgs) Handles txt_Texto.GotFocus
         Try
             ComFocus(Me, txt_Texto, "", 0)
             ' The status hint follows the field index: 0 code, 1 description, 2 rate.
@@ -21,7 +21,7 @@ Partial Public Class frm_PesqMateriais_NCM
         End Try
     End Sub
 
-    Private Sub frm_PesqMateriais_NCM_FormClosed(sender As Object, e As FormClosedEventArgs)
+    Private Sub frm_PesqMateriais_NCM_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
         Try
             ' Both globals are cleared so the next opening does not inherit this caller.
             frm_Nome = String.Empty
@@ -31,7 +31,7 @@ Partial Public Class frm_PesqMateriais_NCM
         End Try
     End Sub
 
-    Private Sub frm_PesqMateriais_NCM_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub frm_PesqMateriais_NCM_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
         Try
             ' Shift is Boolean and compares to 0 as False, so Shift plus the search key does not
             ' search.
@@ -44,7 +44,7 @@ Partial Public Class frm_PesqMateriais_NCM
         End Try
     End Sub
 
-    Private Sub frm_PesqMateriais_NCM_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub frm_PesqMateriais_NCM_KeyPress(sender As Object, e As KeyPressEventArgs) Handles MyBase.KeyPress
         Try
             Select Case Asc(e.KeyChar)
 
@@ -61,7 +61,7 @@ Partial Public Class frm_PesqMateriais_NCM
         End Try
     End Sub
 
-    Private Sub txt_Texto_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Texto_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Texto.KeyDown
         Try
             If e.KeyCode = Keys.Enter Then
                 Pesquisar()
@@ -71,7 +71,7 @@ Partial Public Class frm_PesqMateriais_NCM
         End Try
     End Sub
 
-    Private Sub txt_Texto_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Texto_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Texto.KeyPress
         Try
             Select Case cmb_Campos.SelectedIndex
                 Case -1
@@ -86,7 +86,7 @@ Partial Public Class frm_PesqMateriais_NCM
         End Try
     End Sub
 
-    Private Sub cmb_Metodo_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cmb_Metodo_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmb_Metodo.SelectedIndexChanged
         Try
             ' Changing the method repeats the search only when there is text to search.
             If Trim(txt_Texto.Text) <> "" Then
@@ -97,7 +97,7 @@ Partial Public Class frm_PesqMateriais_NCM
         End Try
     End Sub
 
-    Private Sub cmb_Campos_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cmb_Campos_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmb_Campos.SelectedIndexChanged
         Try
             Select Case cmb_Campos.SelectedIndex
                 Case -1
@@ -115,7 +115,7 @@ Partial Public Class frm_PesqMateriais_NCM
         End Try
     End Sub
 
-    Private Sub txt_Texto_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Texto_LostFocus(sender As Object, e As EventArgs) Handles txt_Texto.LostFocus
         Try
             SemFocus(Me, txt_Texto, 1)
         Catch ex As System.Exception
@@ -123,7 +123,7 @@ Partial Public Class frm_PesqMateriais_NCM
         End Try
     End Sub
 
-    Private Sub frm_PesqMateriais_NCM_Load(sender As Object, e As EventArgs)
+    Private Sub frm_PesqMateriais_NCM_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
             Alinha_Header()
             ' Every time the window loads, rows flagged X_NBS = 1 are deleted from
@@ -134,7 +134,7 @@ Partial Public Class frm_PesqMateriais_NCM
         End Try
     End Sub
 
-    Private Sub frm_PesqMateriais_NCM_Shown(sender As Object, e As EventArgs)
+    Private Sub frm_PesqMateriais_NCM_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         Try
             Carrega_Imagens()
             Dicas_BarraMenu(Me, Nav_Bar)

@@ -15,7 +15,7 @@ Partial Public Class frm_PesqPadrao
     ''' text. Errors are passed to Trata_Erros, so nothing escapes to the code that raised the
     ''' event.
     ''' </summary>
-    Private Sub txt_Texto_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Texto_GotFocus(sender As Object, e As EventArgs) Handles txt_Texto.GotFocus
         Try
             ' ComFocus runs before any hint is written and sits inside the same Try. If it throws,
             ' control jumps to the Catch and neither label is changed on this focus.

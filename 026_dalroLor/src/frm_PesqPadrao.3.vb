@@ -13,7 +13,7 @@ Partial Public Class frm_PesqPadrao
    Friend WithEvents cmb_Metodo As System.Windows.Forms.ComboBox
    Friend WithEvents cmb_Campos As System.Windows.Forms.ComboBox
 
-   Private Sub frm_PesqPadrao_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs)
+   Private Sub frm_PesqPadrao_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
       Try
          ' Closing resets the shared form-name state for the next caller.
          Frm_Nome = String.Empty : Frm_Chamou = String.Empty
@@ -21,7 +21,7 @@ Partial Public Class frm_PesqPadrao
          Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
       End Try
    End Sub
-   Private Sub frm_PesqPadrao_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+   Private Sub frm_PesqPadrao_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
       Try
          ' Shifted presses are left alone. Handled stays False, so the key still reaches the
          ' focused control.
@@ -32,7 +32,7 @@ Partial Public Class frm_PesqPadrao
          Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
       End Try
    End Sub
-   Private Sub frm_PesqPadrao_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+   Private Sub frm_PesqPadrao_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
       Dim KeyAscii As Integer = Asc(e.KeyChar)
       Try
          Select Case KeyAscii
@@ -47,14 +47,14 @@ Partial Public Class frm_PesqPadrao
          Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
       End Try
    End Sub
-   Private Sub txt_Texto_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+   Private Sub txt_Texto_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txt_Texto.KeyDown
       Try
          If e.KeyCode = Keys.Enter Then Call Pesquisar()
       Catch ex As Exception
          Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
       End Try
    End Sub
-   Private Sub txt_Texto_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+   Private Sub txt_Texto_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Texto.KeyPress
       Try
          ' Field 0 accepts only what Numeros lets through and field 1 only what Letras does. Any
          ' other field takes every character.
@@ -69,7 +69,7 @@ Partial Public Class frm_PesqPadrao
          Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
       End Try
    End Sub
-   Private Sub cmb_Metodo_SelectedIndexChanged(sender As Object, e As System.EventArgs)
+   Private Sub cmb_Metodo_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles cmb_Metodo.SelectedIndexChanged
       Try
          ' Changing the method searches again only when there is non-blank text. Whitespace alone
          ' counts as empty.
@@ -78,7 +78,7 @@ Partial Public Class frm_PesqPadrao
          Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
       End Try
    End Sub
-   Private Sub cmb_Campos_SelectedIndexChanged(sender As Object, e As System.EventArgs)
+   Private Sub cmb_Campos_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles cmb_Campos.SelectedIndexChanged
       Try
          ' For field 0 the method choice does not apply, so it is locked.
          Select Case cmb_Campos.SelectedIndex
@@ -96,11 +96,11 @@ Partial Public Class frm_PesqPadrao
       End Try
    End Sub
 
-   Private Sub txt_Texto_LostFocus(sender As Object, e As EventArgs)
+   Private Sub txt_Texto_LostFocus(sender As Object, e As EventArgs) Handles txt_Texto.LostFocus
       Call SemFocus(Me, txt_Texto, 1)
    End Sub
 
-   Private Sub frm_PesqPadrao_Load(sender As Object, e As System.EventArgs)
+   Private Sub frm_PesqPadrao_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
       Call Alinha_Header()
    End Sub
 End Class

@@ -37,7 +37,7 @@ Partial Public Class frm_PesqPadrao
     ''' prefills and searches for some history lookups. Columns added here are appended to whatever
     ''' columns the grid already has, except in the branch that clears them.
     ''' </summary>
-    Private Sub frm_PesqPadrao_Shown(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frm_PesqPadrao_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         Try
             Carrega_Imagens()
             Dicas_BarraMenu(Me, Nav_Bar)

@@ -1,17 +1,17 @@
 Partial Public Class frm_PesqPadrao
     Inherits Form
 
-    Private Sub btn_Pesquisar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Pesquisar_Click(sender As Object, e As EventArgs) Handles btn_Pesquisar.Click
         ' Braces make SendKeys send the looked-up name as a named key rather than typed
         ' characters; it goes to whichever control has focus.
         SendKeys.Send("{" & Funcoes.Busca_Descricao_Tecla(Variaveis.Cd_Pesquisar) & "}")
     End Sub
 
-    Private Sub btn_MultiSelecao_Click(sender As Object, e As EventArgs)
+    Private Sub btn_MultiSelecao_Click(sender As Object, e As EventArgs) Handles btn_MultiSelecao.Click
         Selecionar()
     End Sub
 
-    Private Sub btn_Sair_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Sair_Click(sender As Object, e As EventArgs) Handles btn_Sair.Click
         Try
             Close()
 
@@ -23,11 +23,11 @@ Partial Public Class frm_PesqPadrao
         End Try
     End Sub
 
-    Private Sub dgv_Pesquisa_DoubleClick(sender As Object, e As EventArgs)
+    Private Sub dgv_Pesquisa_DoubleClick(sender As Object, e As EventArgs) Handles dgv_Pesquisa.DoubleClick
         Selecionar()
     End Sub
 
-    Private Sub dgv_Pesquisa_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub dgv_Pesquisa_KeyDown(sender As Object, e As KeyEventArgs) Handles dgv_Pesquisa.KeyDown
         Try
             If e.KeyCode = Keys.Enter Then
                 Selecionar()

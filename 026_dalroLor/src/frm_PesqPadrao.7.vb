@@ -11,7 +11,7 @@ Partial Public Class frm_PesqPadrao
     Public Delegate Sub SelecionarConcluidoEventHandler(params As Dictionary(Of String, String))
     Public Event SelecionarConcluido As SelecionarConcluidoEventHandler
 
-    Private Sub dgv_Pesquisa_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub dgv_Pesquisa_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles dgv_Pesquisa.CellEndEdit
         ' Header cells report -1 indexes, so the guard skips them; only edits to the
         ' card-administrator percentage column reach the database.
         If e.ColumnIndex >= 0 AndAlso e.RowIndex >= 0 AndAlso dgv_Pesquisa.Columns(e.ColumnIndex).DataPropertyName = "PR_ADMINISTRADORA_TEF" Then

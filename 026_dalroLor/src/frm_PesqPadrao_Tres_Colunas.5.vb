@@ -7,7 +7,7 @@ Partial Class frm_PesqPadrao_Tres_Colunas
     ''' and then by the selected column. If the screen or the index is not listed, nothing is
     ''' assigned and the status text keeps whatever it showed before.
     ''' </summary>
-    Private Sub txt_Texto_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Texto_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Texto.GotFocus
         Try
 
             ' This runs before the hint is chosen. If it throws, no hint is set and the error goes

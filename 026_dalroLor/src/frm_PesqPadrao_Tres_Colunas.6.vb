@@ -5,7 +5,7 @@ Partial Public Class frm_PesqPadrao_Tres_Colunas
     Friend WithEvents cmb_Metodo As System.Windows.Forms.ComboBox
     Friend WithEvents cmb_Campos As System.Windows.Forms.ComboBox
 
-    Private Sub frm_PesqPadrao_Tres_Colunas_FormClosed(sender As Object, e As FormClosedEventArgs)
+    Private Sub frm_PesqPadrao_Tres_Colunas_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
         Try
             ' Clears the caller tracking so a later opening starts without a stale caller.
             frm_Nome = String.Empty
@@ -14,7 +14,7 @@ Partial Public Class frm_PesqPadrao_Tres_Colunas
             Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub frm_PesqPadrao_Tres_Colunas_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub frm_PesqPadrao_Tres_Colunas_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         Try
             ' Shift plus the search key does not trigger a search.
             If e.KeyCode = Cd_Pesquisar And e.Shift = False Then
@@ -25,7 +25,7 @@ Partial Public Class frm_PesqPadrao_Tres_Colunas
             Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub frm_PesqPadrao_Tres_Colunas_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub frm_PesqPadrao_Tres_Colunas_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
         Try
             Select Case Asc(e.KeyChar)
                 Case 27
@@ -39,7 +39,7 @@ Partial Public Class frm_PesqPadrao_Tres_Colunas
             Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub txt_Texto_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Texto_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txt_Texto.KeyDown
         Try
             If e.KeyCode = System.Windows.Forms.Keys.Enter Then
                 Pesquisar()
@@ -48,7 +48,7 @@ Partial Public Class frm_PesqPadrao_Tres_Colunas
             Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub txt_Texto_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Texto_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Texto.KeyPress
         Try
             Select Case cmb_Campos.SelectedIndex
                 Case 0
@@ -63,7 +63,7 @@ Partial Public Class frm_PesqPadrao_Tres_Colunas
             Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub cmb_Metodo_SelectedIndexChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub cmb_Metodo_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles cmb_Metodo.SelectedIndexChanged
         Try
             ' Changing the method re-runs the search only when a term is present; whitespace alone
             ' counts as empty.
@@ -72,7 +72,7 @@ Partial Public Class frm_PesqPadrao_Tres_Colunas
             Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub cmb_Campos_SelectedIndexChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub cmb_Campos_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles cmb_Campos.SelectedIndexChanged
         Try
             Select Case cmb_Campos.SelectedIndex
                 Case 0
@@ -89,10 +89,10 @@ Partial Public Class frm_PesqPadrao_Tres_Colunas
             Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub txt_Texto_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Texto_LostFocus(sender As Object, e As System.EventArgs) Handles txt_Texto.LostFocus
         SemFocus(Me, txt_Texto, 1)
     End Sub
-    Private Sub frm_PesqPadrao_Tres_Colunas_Load(sender As Object, e As EventArgs)
+    Private Sub frm_PesqPadrao_Tres_Colunas_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Alinha_Header()
     End Sub
 End Class

@@ -19,7 +19,7 @@ Partial Public Class frm_PesqPadrao_Tres_Colunas
     ''' columns and the search-field list. Any exception, including one from the helper calls below,
     ''' ends the setup and is passed to Trata_Erros.
     ''' </summary>
-    Private Sub frm_PesqPadrao_Tres_Colunas_Shown(sender As Object, e As EventArgs)
+    Private Sub frm_PesqPadrao_Tres_Colunas_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         Try
             Carrega_Imagens()
             Dicas_BarraMenu(Me, Nav_Bar)

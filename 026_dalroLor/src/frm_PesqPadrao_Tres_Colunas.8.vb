@@ -7,18 +7,18 @@ Partial Public Class frm_PesqPadrao_Tres_Colunas
 
     Dim Cor As Color
 
-    Private Sub btn_Pesquisar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Pesquisar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Pesquisar.Click
         ' Search is started by simulating the key bound to Cd_Pesquisar. The braces make SendKeys
         ' read the returned text as a key name, so Busca_Descricao_Tecla must return a valid
         ' SendKeys key name.
         SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Pesquisar) & "}")
     End Sub
 
-    Private Sub btn_MultiSelecao_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_MultiSelecao_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_MultiSelecao.Click
         Call Selecionar()
     End Sub
 
-    Private Sub btn_Sair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Sair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Sair.Click
 
         Try
 
@@ -32,7 +32,7 @@ Partial Public Class frm_PesqPadrao_Tres_Colunas
 
     End Sub
 
-    Private Sub dgv_Pesquisa_CellFormatting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs)
+    Private Sub dgv_Pesquisa_CellFormatting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles dgv_Pesquisa.CellFormatting
 
         Try
 
@@ -73,12 +73,12 @@ Partial Public Class frm_PesqPadrao_Tres_Colunas
 
     End Sub
 
-    Private Sub dgv_Pesquisa_DoubleClick(sender As Object, e As EventArgs)
+    Private Sub dgv_Pesquisa_DoubleClick(sender As Object, e As EventArgs) Handles dgv_Pesquisa.DoubleClick
         Call Selecionar()
     End Sub
 
 
-    Private Sub dgv_Pesquisa_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub dgv_Pesquisa_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles dgv_Pesquisa.KeyDown
         Try
 
             ' Enter selects the record, the same as a double-click or the selection button.

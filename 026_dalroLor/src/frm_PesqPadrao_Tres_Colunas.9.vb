@@ -11,7 +11,7 @@ Partial Public Class frm_PesqPadrao_Tres_Colunas
     ''' search. Each Case groups caller names that share one table name and one view name for
     ''' Informacao_Tabelas.
     ''' </summary>
-    Private Sub btn_Informacao_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Informacao_Click(sender As Object, e As EventArgs) Handles btn_Informacao.Click
         Try
             ' The key is the caller name stored in Variaveis.frm_Chamou before this search opened.
             ' There is no Case Else, so a name not listed in any Case falls through and the button

@@ -592,13 +592,13 @@ Public Class frm_Pesq_Eventos
         End Try
     End Sub
 
-    Private Sub dgv_Pesquisa_DoubleClick(sender As Object, e As EventArgs)
+    Private Sub dgv_Pesquisa_DoubleClick(sender As Object, e As EventArgs) Handles dgv_Pesquisa.DoubleClick
 
         Call Selecionar()
 
     End Sub
 
-    Private Sub dgv_Pesquisa_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub dgv_Pesquisa_KeyDown(sender As Object, e As KeyEventArgs) Handles dgv_Pesquisa.KeyDown
 
         Try
 

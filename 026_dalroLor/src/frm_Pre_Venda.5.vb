@@ -146,7 +146,7 @@ Partial Public Class frm_Pre_Venda
 
 #Region " Trata Eventos - nMivorio "
 
-    Private Sub frm_Pre_Venda_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frm_Pre_Venda_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         Try
             ' The record lock is released while TbNFEntrada is still open, because the unlock call
             ' receives this recordset.
@@ -170,7 +170,7 @@ Partial Public Class frm_Pre_Venda
         End Try
     End Sub
 
-    Private Sub frm_Pre_Venda_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub frm_Pre_Venda_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         Try
             Dim Nr_Cupom_Fiscal_String As String = ""
 
@@ -291,7 +291,7 @@ Partial Public Class frm_Pre_Venda
         End Try
     End Sub
 
-    Private Sub frm_Pre_Venda_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub frm_Pre_Venda_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
         Try
             Enter_Tab(Me, e)
         Catch ex As Exception
@@ -412,7 +412,7 @@ Partial Public Class frm_Pre_Venda
 
 #Region " Trata Eventos - Formulário "
 
-    Private Sub frm_Pre_Venda_Shown(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frm_Pre_Venda_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         Try
             frm_Principal.st_Status.Text = "Aguarde... Verificando Configurações Orçamentos."
             System.Windows.Forms.Application.DoEvents()
@@ -442,7 +442,7 @@ Partial Public Class frm_Pre_Venda
         End Try
     End Sub
 
-    Private Sub frm_Pre_Venda_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frm_Pre_Venda_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             ' Permissions load first. The search shortcut reads X_ALTERAR from TbPermissoes, and
             ' that fails if the recordset was never filled.

@@ -187,7 +187,7 @@ Partial Public Class frm_Pre_Venda
         End Try
     End Sub
 
-    Private Sub frm_Pre_Venda_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frm_Pre_Venda_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Try
             If TbPermissoes("X_Alterar").Value = True Then
                 If btn_Editar.Enabled = False Then

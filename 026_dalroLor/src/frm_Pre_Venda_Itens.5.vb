@@ -93,7 +93,7 @@ Partial Public Class frm_Pre_Venda_Itens
     ''' Each button sends the key bound to its action, so mouse and keyboard follow the same
     ''' handler.
     ''' </summary>
-    Private Sub btn_Novo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Novo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Novo.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Novo) & "}")
         Catch ex As Exception
@@ -101,7 +101,7 @@ Partial Public Class frm_Pre_Venda_Itens
         End Try
     End Sub
 
-    Private Sub btn_Editar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Editar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Editar.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Editar) & "}")
         Catch ex As Exception
@@ -109,7 +109,7 @@ Partial Public Class frm_Pre_Venda_Itens
         End Try
     End Sub
 
-    Private Sub btn_Salvar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Salvar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Salvar.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Salvar) & "}")
         Catch ex As Exception
@@ -117,7 +117,7 @@ Partial Public Class frm_Pre_Venda_Itens
         End Try
     End Sub
 
-    Private Sub btn_Cancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Cancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Cancelar.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Cancelar) & "}")
         Catch ex As Exception
@@ -125,7 +125,7 @@ Partial Public Class frm_Pre_Venda_Itens
         End Try
     End Sub
 
-    Private Sub btn_Ajuda_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Ajuda_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Ajuda.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Ajuda) & "}")
         Catch ex As Exception
@@ -133,7 +133,7 @@ Partial Public Class frm_Pre_Venda_Itens
         End Try
     End Sub
 
-    Private Sub btn_Informacao_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Informacao_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Informacao.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_InfoTab) & "}")
         Catch ex As Exception
@@ -141,7 +141,7 @@ Partial Public Class frm_Pre_Venda_Itens
         End Try
     End Sub
 
-    Private Sub btn_Sair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Sair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Sair.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Sair) & "}")
         Catch ex As Exception
@@ -153,21 +153,21 @@ Partial Public Class frm_Pre_Venda_Itens
 #Region "Campos"
 
 #Region "Campo Valor Unitário"
-    Private Sub txt_VlUnitario_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_VlUnitario_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_VlUnitario.GotFocus
         ComFocus(Me, txt_VlUnitario, "Valor Unitário.", 0)
     End Sub
 
     ''' <summary>
     ''' Typing is blocked until a numeric product code is present.
     ''' </summary>
-    Private Sub txt_VlUnitario_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_VlUnitario_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_VlUnitario.KeyPress
         If IsNumeric(txt_Produto.Text) = False Then
             e.Handled = True
         End If
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_VlUnitario_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_VlUnitario_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_VlUnitario.KeyDown
         Try
             If IsNumeric(txt_Produto.Text) = False Then
                 Exit Sub
@@ -183,7 +183,7 @@ Partial Public Class frm_Pre_Venda_Itens
         End Try
     End Sub
 
-    Private Sub txt_VlUnitario_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_VlUnitario_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_VlUnitario.LostFocus
         SemFocus(Me, txt_VlUnitario, 1)
     End Sub
 
@@ -406,11 +406,11 @@ Partial Public Class frm_Pre_Venda_Itens
 
 #Region "Campo Quantidade"
 
-    Private Sub txt_NrQuantidade_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_NrQuantidade_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_NrQuantidade.GotFocus
         ComFocus(Me, txt_NrQuantidade, "Informa a Quantidade.", 0)
     End Sub
 
-    Private Sub txt_NrQuantidade_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_NrQuantidade_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_NrQuantidade.KeyPress
         If Not IsNumeric(Me.txt_Produto.Text) Then
             e.Handled = True
         End If
@@ -425,7 +425,7 @@ Partial Public Class frm_Pre_Venda_Itens
         End If
     End Sub
 
-    Private Sub txt_NrQuantidade_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_NrQuantidade_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_NrQuantidade.LostFocus
         SemFocus(Me, txt_NrQuantidade, 1)
     End Sub
 
@@ -453,7 +453,7 @@ Partial Public Class frm_Pre_Venda_Itens
         Return False
     End Function
 
-    Private Sub txt_NrQuantidade_Validating(ByVal sender As Object, ByVal e As CancelEventArgs)
+    Private Sub txt_NrQuantidade_Validating(ByVal sender As Object, ByVal e As CancelEventArgs) Handles txt_NrQuantidade.Validating
         Try
             If txt_NrQuantidade.Text = txt_DescCampo Then
                 Exit Sub

@@ -7,7 +7,7 @@ Partial Public Class frm_Pre_Venda_Itens
     Private Numero_Casas_Decimais_Vl_Unitario As Integer
     Private X_Altera_Valor_Pre_Venda As Boolean
 
-    Private Sub dgv_Detalhamento_DoubleClick(sender As Object, e As EventArgs)
+    Private Sub dgv_Detalhamento_DoubleClick(sender As Object, e As EventArgs) Handles dgv_Detalhamento.DoubleClick
         Try
             With Me.dgv_Detalhamento
                 ' The scroll position and row index are saved before Localizar and restored after
@@ -205,15 +205,15 @@ Partial Public Class frm_Pre_Venda_Itens
         End Try
     End Sub
 
-    Private Sub txt_Motivo_VlUnitario_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Motivo_VlUnitario_GotFocus(sender As Object, e As EventArgs) Handles txt_Motivo_VlUnitario.GotFocus
         Call ComFocus(Me, Me.txt_Motivo_VlUnitario, "Motivo Valor Unitário Abaixo Valor Mínimo Permitido", 0)
     End Sub
 
-    Private Sub txt_Motivo_VlUnitario_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Motivo_VlUnitario_LostFocus(sender As Object, e As EventArgs) Handles txt_Motivo_VlUnitario.LostFocus
         Call SemFocus(Me, Me.txt_Motivo_VlUnitario, 1)
     End Sub
 
-    Private Sub txt_Motivo_VlUnitario_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Motivo_VlUnitario_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Motivo_VlUnitario.Validating
         ' The required-reason check is skipped while the text still equals the snapshot taken for
         ' this field.
         If Me.txt_Motivo_VlUnitario.Text <> txt_DescCampo Then
@@ -225,19 +225,19 @@ Partial Public Class frm_Pre_Venda_Itens
         End If
     End Sub
 
-    Private Sub txt_VlDesconto_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlDesconto_GotFocus(sender As Object, e As EventArgs) Handles txt_VlDesconto.GotFocus
         Call ComFocus(Me, Me.txt_VlDesconto, "Valor do Desconto.", 0)
     End Sub
 
-    Private Sub txt_VlDesconto_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_VlDesconto_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_VlDesconto.KeyPress
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_VlDesconto_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlDesconto_LostFocus(sender As Object, e As EventArgs) Handles txt_VlDesconto.LostFocus
         Call SemFocus(Me, Me.txt_VlDesconto, 1)
     End Sub
 
-    Private Sub txt_VlDesconto_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_VlDesconto_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_VlDesconto.Validating
         Try
             ' Validation runs only when the text differs from txt_DescCampo. That snapshot is
             ' shared across fields, so changing it elsewhere affects this check.
@@ -307,15 +307,15 @@ Partial Public Class frm_Pre_Venda_Itens
         End Try
     End Sub
 
-    Private Sub txt_PrDesconto_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_PrDesconto_GotFocus(sender As Object, e As EventArgs) Handles txt_PrDesconto.GotFocus
         Call ComFocus(Me, Me.txt_PrDesconto, "Percentual de Desconto.", 0)
     End Sub
 
-    Private Sub txt_PrDesconto_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_PrDesconto_LostFocus(sender As Object, e As EventArgs) Handles txt_PrDesconto.LostFocus
         Call SemFocus(Me, Me.txt_PrDesconto, 1)
     End Sub
 
-    Private Sub txt_PrDesconto_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_PrDesconto_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_PrDesconto.KeyPress
         ' Any keystroke clears the cascade label, because a typed percentage replaces a cascade
         ' discount.
         Me.lbl_PrDesconto_Cascata.Text = ""
@@ -328,7 +328,7 @@ Partial Public Class frm_Pre_Venda_Itens
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_PrDesconto_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_PrDesconto_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_PrDesconto.Validating
         Try
             ' The field is unchanged against the shared snapshot, so none of the checks or derived
             ' values are recomputed.

@@ -189,7 +189,7 @@ Partial Public Class frm_Pre_Venda_Itens
         End If
     End Sub
 
-    Private Sub txt_PrDesconto_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_PrDesconto_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txt_PrDesconto.KeyDown
 
         Try
 

@@ -256,7 +256,7 @@ Partial Public Class frm_Rateio_Custos
 
 #Region "Empresa"
 
-	Private Sub txt_Empresa_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+	Private Sub txt_Empresa_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Empresa.GotFocus
 
 		Try
 
@@ -267,7 +267,7 @@ Partial Public Class frm_Rateio_Custos
 		End Try
 
 	End Sub
-	Private Sub txt_Empresa_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+	Private Sub txt_Empresa_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Empresa.LostFocus
 
 		Try
 
@@ -278,13 +278,13 @@ Partial Public Class frm_Rateio_Custos
 		End Try
 
 	End Sub
-	Private Sub txt_Empresa_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+	Private Sub txt_Empresa_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Empresa.KeyPress
 
 		' The code returned by NumerosP replaces the typed character.
 		e.KeyChar = Convert.ToChar(NumerosP(Convert.ToInt32(e.KeyChar)))
 
 	End Sub
-	Private Sub txt_Empresa_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+	Private Sub txt_Empresa_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_Empresa.KeyDown
 
 		Try
 
@@ -295,7 +295,7 @@ Partial Public Class frm_Rateio_Custos
 		End Try
 
 	End Sub
-	Private Sub txt_Empresa_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+	Private Sub txt_Empresa_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Empresa.Validating
 
 		Try
 
@@ -363,7 +363,7 @@ Partial Public Class frm_Rateio_Custos
 
 #Region "Filial"
 
-	Private Sub txt_Filial_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+	Private Sub txt_Filial_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Filial.GotFocus
 
 		Try
 
@@ -374,7 +374,7 @@ Partial Public Class frm_Rateio_Custos
 		End Try
 
 	End Sub
-	Private Sub txt_Filial_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+	Private Sub txt_Filial_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Filial.LostFocus
 
 		Try
 
@@ -385,12 +385,12 @@ Partial Public Class frm_Rateio_Custos
 		End Try
 
 	End Sub
-	Private Sub txt_Filial_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+	Private Sub txt_Filial_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Filial.KeyPress
 
 		e.KeyChar = Convert.ToChar(NumerosP(Convert.ToInt32(e.KeyChar)))
 
 	End Sub
-	Private Sub txt_Filial_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+	Private Sub txt_Filial_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_Filial.KeyDown
 
 		Try
 
@@ -401,7 +401,7 @@ Partial Public Class frm_Rateio_Custos
 		End Try
 
 	End Sub
-	Private Sub txt_Filial_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+	Private Sub txt_Filial_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Filial.Validating
 
 		Try
 
@@ -464,7 +464,7 @@ Partial Public Class frm_Rateio_Custos
 
 #Region "Entidade"
 
-	Private Sub txt_Entidade_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+	Private Sub txt_Entidade_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Entidade.GotFocus
 
 		Try
 
@@ -475,7 +475,7 @@ Partial Public Class frm_Rateio_Custos
 		End Try
 
 	End Sub
-	Private Sub txt_Entidade_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+	Private Sub txt_Entidade_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Entidade.LostFocus
 
 		Try
 
@@ -486,12 +486,12 @@ Partial Public Class frm_Rateio_Custos
 		End Try
 
 	End Sub
-	Private Sub txt_Entidade_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+	Private Sub txt_Entidade_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Entidade.KeyPress
 
 		e.KeyChar = Convert.ToChar(NumerosP(Convert.ToInt32(e.KeyChar)))
 
 	End Sub
-	Private Sub txt_Entidade_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+	Private Sub txt_Entidade_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_Entidade.KeyDown
 
 		Try
 

@@ -11,7 +11,7 @@ Imports Mivorio.Empresarial.Repositorio
 Partial Public Class frm_Rateio_Custos
     Inherits System.Windows.Forms.Form
 
-    Private Sub txt_Entidade_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_Entidade_Validating(sender As Object, e As CancelEventArgs) Handles txt_Entidade.Validating
         Try
             If txt_Entidade.Text = Variaveis.txt_DescCampo Then Exit Sub
 
@@ -54,7 +54,7 @@ Partial Public Class frm_Rateio_Custos
         End Try
     End Sub
 
-    Private Sub txt_DtInicial_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_DtInicial_GotFocus(sender As Object, e As EventArgs) Handles txt_DtInicial.GotFocus
         Try
             Call ComFocus(Me, txt_DtInicial, "Data Inicial.", 0)
         Catch ex As Exception
@@ -62,7 +62,7 @@ Partial Public Class frm_Rateio_Custos
         End Try
     End Sub
 
-    Private Sub txt_DtInicial_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_DtInicial_LostFocus(sender As Object, e As EventArgs) Handles txt_DtInicial.LostFocus
         Try
             Call SemFocus(Me, txt_DtInicial, 1)
         Catch ex As Exception
@@ -70,11 +70,11 @@ Partial Public Class frm_Rateio_Custos
         End Try
     End Sub
 
-    Private Sub txt_DtInicial_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_DtInicial_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_DtInicial.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_DtInicial_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_DtInicial_Validating(sender As Object, e As CancelEventArgs) Handles txt_DtInicial.Validating
         Try
             If Trim(txt_DtInicial.Text) <> "" Then
                 If Format_Data(txt_DtInicial, txt_DtInicial.Text) = False Then
@@ -94,7 +94,7 @@ Partial Public Class frm_Rateio_Custos
         End Try
     End Sub
 
-    Private Sub txt_DtFinal_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_DtFinal_GotFocus(sender As Object, e As EventArgs) Handles txt_DtFinal.GotFocus
         Try
             Call ComFocus(Me, txt_DtFinal, "Data Final.", 0)
         Catch ex As Exception
@@ -102,7 +102,7 @@ Partial Public Class frm_Rateio_Custos
         End Try
     End Sub
 
-    Private Sub txt_DtFinal_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_DtFinal_LostFocus(sender As Object, e As EventArgs) Handles txt_DtFinal.LostFocus
         Try
             Call SemFocus(Me, txt_DtFinal, 1)
         Catch ex As Exception
@@ -110,11 +110,11 @@ Partial Public Class frm_Rateio_Custos
         End Try
     End Sub
 
-    Private Sub txt_DtFinal_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_DtFinal_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_DtFinal.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_DtFinal_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_DtFinal_Validating(sender As Object, e As CancelEventArgs) Handles txt_DtFinal.Validating
         Try
             If Trim(txt_DtFinal.Text) <> "" Then
                 If Format_Data(txt_DtFinal, txt_DtFinal.Text) = False Then
@@ -135,7 +135,7 @@ Partial Public Class frm_Rateio_Custos
         End Try
     End Sub
 
-    Private Sub txt_NrDocumento_Inicial_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_NrDocumento_Inicial_GotFocus(sender As Object, e As EventArgs) Handles txt_NrDocumento_Inicial.GotFocus
         Try
             Call ComFocus(Me, txt_NrDocumento_Inicial, "Número do Documento Inicial.", 0)
         Catch ex As Exception
@@ -143,11 +143,11 @@ Partial Public Class frm_Rateio_Custos
         End Try
     End Sub
 
-    Private Sub txt_NrDocumento_Inicial_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_NrDocumento_Inicial_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_NrDocumento_Inicial.KeyPress
         e.KeyChar = Convert.ToChar(NumerosP(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_NrDocumento_Inicial_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_NrDocumento_Inicial_LostFocus(sender As Object, e As EventArgs) Handles txt_NrDocumento_Inicial.LostFocus
         Try
             Call SemFocus(Me, txt_NrDocumento_Inicial, 1)
         Catch ex As Exception
@@ -155,7 +155,7 @@ Partial Public Class frm_Rateio_Custos
         End Try
     End Sub
 
-    Private Sub txt_NrDocumento_Final_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_NrDocumento_Final_GotFocus(sender As Object, e As EventArgs) Handles txt_NrDocumento_Final.GotFocus
         Try
             Call ComFocus(Me, txt_NrDocumento_Final, "Número do Documento Final.", 0)
         Catch ex As Exception
@@ -163,11 +163,11 @@ Partial Public Class frm_Rateio_Custos
         End Try
     End Sub
 
-    Private Sub txt_NrDocumento_Final_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_NrDocumento_Final_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_NrDocumento_Final.KeyPress
         e.KeyChar = Convert.ToChar(NumerosP(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_NrDocumento_Final_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_NrDocumento_Final_LostFocus(sender As Object, e As EventArgs) Handles txt_NrDocumento_Final.LostFocus
         Try
             Call SemFocus(Me, txt_NrDocumento_Final, 1)
         Catch ex As Exception
@@ -185,7 +185,7 @@ Partial Public Class frm_Rateio_Custos
         End Try
     End Sub
 
-    Private Sub btn_Pesquisar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Pesquisar_Click(sender As Object, e As EventArgs) Handles btn_Pesquisar.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Pesquisar) & "}")
         Catch ex As Exception
@@ -193,7 +193,7 @@ Partial Public Class frm_Rateio_Custos
         End Try
     End Sub
 
-    Private Sub btn_Sair_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Sair_Click(sender As Object, e As EventArgs) Handles btn_Sair.Click
         Try
             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Sair) & "}")
         Catch ex As Exception
@@ -201,7 +201,7 @@ Partial Public Class frm_Rateio_Custos
         End Try
     End Sub
 
-    Private Sub btn_Limpar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Limpar_Click(sender As Object, e As EventArgs) Handles btn_Limpar.Click
         Try
             frm_Principal.st_Status.Text = "Aguarde... Limpando Tabelas Temporárias."
             Application.DoEvents()
@@ -222,7 +222,7 @@ Partial Public Class frm_Rateio_Custos
         End Try
     End Sub
 
-    Private Sub txt_NrDocumento_Inicial_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_NrDocumento_Inicial_Validating(sender As Object, e As CancelEventArgs) Handles txt_NrDocumento_Inicial.Validating
         Try
             txt_NrDocumento_Final.Text = txt_NrDocumento_Inicial.Text
             Call Provider_Erro(frm_Principal.ErrorProvider, txt_NrDocumento_Inicial, "", ErrorIconAlignment.MiddleLeft)
@@ -289,7 +289,7 @@ Partial Public Class frm_Rateio_Custos
                                End Sub)
     End Sub
 
-    Private Sub btn_Ratear_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Ratear_Click(sender As Object, e As EventArgs) Handles btn_Ratear.Click
         Try
             Dim I_Nr_Indece As Integer = 0
             Dim V_Outras_Notas As Object

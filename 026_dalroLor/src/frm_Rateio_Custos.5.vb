@@ -8,7 +8,7 @@ Imports System.ComponentModel
 Partial Public Class frm_Rateio_Custos
     Inherits System.Windows.Forms.Form
 
-    Private Sub btn_Todos_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Todos_Click(sender As Object, e As EventArgs) Handles btn_Todos.Click
         Try
             frm_Principal.st_Status.Text = "Aguarde... Gerando Dados."
             ' Lets the status text paint before the database calls block the UI thread.

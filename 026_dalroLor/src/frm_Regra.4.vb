@@ -1,7 +1,7 @@
 Partial Public Class frm_Regra
     Inherits System.Windows.Forms.Form
 
-    Private Sub frm_Regra_FormClosed(sender As Object, e As FormClosedEventArgs)
+    Private Sub frm_Regra_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
 
         Try
 
@@ -14,7 +14,7 @@ Partial Public Class frm_Regra
 
     End Sub
 
-    Private Sub frm_Regra_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub frm_Regra_KeyPress(sender As Object, e As KeyPressEventArgs) Handles MyBase.KeyPress
 
         Try
 

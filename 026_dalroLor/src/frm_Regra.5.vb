@@ -10,7 +10,7 @@ Partial Public Class frm_Regra
     ''' Nothing key compares equal to an empty string, and no case uses one, so it also matches
     ''' nothing.
     ''' </summary>
-    Private Sub frm_Regra_Load(sender As Object, e As EventArgs)
+    Private Sub frm_Regra_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Both options are hidden before the Select so that only the item-note case turns them
         ' back on. Any new case that needs them must set Visible itself.
         rb_Produtos.Visible = False

@@ -11,7 +11,7 @@ Partial Public Class frm_Regra
     ''' the formula. If the key matches no Case, txt_Formula keeps the text it already had. Only the
     ''' string is copied, so edits in txt_Formula leave the caller's box unchanged.
     ''' </summary>
-    Private Sub frm_Regra_Shown(sender As Object, e As EventArgs)
+    Private Sub frm_Regra_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         ' Each Case string must match exactly the value the calling screen stored in frm_Chamou.
         ' Renaming a key on only one side silently skips the load. Forms are reached by class
         ' name, so the text is read from each form's default instance.

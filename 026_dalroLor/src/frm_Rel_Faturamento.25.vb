@@ -548,13 +548,13 @@ Partial Public Class frm_Rel_Faturamento
 #End Region
 
 #Region "PEDIDOS"
-    Private Sub txt_Pedido_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Pedido_GotFocus(sender As Object, e As EventArgs) Handles txt_Pedido.GotFocus
 
         Call ComFocus(Me, txt_Pedido, "Código da Pedido.", 1)
 
     End Sub
 
-    Private Sub txt_Pedido_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Pedido_LostFocus(sender As Object, e As EventArgs) Handles txt_Pedido.LostFocus
 
         Call SemFocus(Me, txt_Pedido, 1)
 

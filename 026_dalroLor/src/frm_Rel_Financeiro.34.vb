@@ -339,10 +339,10 @@ Partial Public Class frm_Rel_Financeiro
     Private Sub txt_CME_DUF_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles txt_CME_DUF.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
-    Private Sub txt_CME_DUF_GotFocus(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub txt_CME_DUF_GotFocus(ByVal sender As Object, ByVal e As EventArgs) Handles txt_CME_DUF.GotFocus
         ComFocus(Me, txt_CME_DUF, "Código da Natureza.", 0)
     End Sub
-    Private Sub txt_CME_DUF_LostFocus(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub txt_CME_DUF_LostFocus(ByVal sender As Object, ByVal e As EventArgs) Handles txt_CME_DUF.LostFocus
         SemFocus(Me, txt_CME_DUF, 1)
     End Sub
     Private Sub btn_CME_DUF_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btn_CME_DUF.Click

@@ -289,7 +289,7 @@ Partial Public Class frm_Requisicao_Itens
 
 #Region "Botões de Atalho"
 
-    Private Sub btn_Novo_Click(sender As Object, e As System.EventArgs)
+    Private Sub btn_Novo_Click(sender As Object, e As System.EventArgs) Handles btn_Novo.Click
 
         Try
 
@@ -304,7 +304,7 @@ Partial Public Class frm_Requisicao_Itens
 
     End Sub
 
-    Private Sub btn_Editar_Click(sender As Object, e As System.EventArgs)
+    Private Sub btn_Editar_Click(sender As Object, e As System.EventArgs) Handles btn_Editar.Click
 
         Try
 
@@ -318,7 +318,7 @@ Partial Public Class frm_Requisicao_Itens
 
     End Sub
 
-    Private Sub btn_Imprimir_Click(sender As Object, e As System.EventArgs)
+    Private Sub btn_Imprimir_Click(sender As Object, e As System.EventArgs) Handles btn_Imprimir.Click
 
         Try
 
@@ -332,7 +332,7 @@ Partial Public Class frm_Requisicao_Itens
 
     End Sub
 
-    Private Sub btn_Salvar_Click(sender As Object, e As System.EventArgs)
+    Private Sub btn_Salvar_Click(sender As Object, e As System.EventArgs) Handles btn_Salvar.Click
 
         Try
 
@@ -346,7 +346,7 @@ Partial Public Class frm_Requisicao_Itens
 
     End Sub
 
-    Private Sub btn_Cancelar_Click(sender As Object, e As System.EventArgs)
+    Private Sub btn_Cancelar_Click(sender As Object, e As System.EventArgs) Handles btn_Cancelar.Click
 
         Try
 
@@ -360,7 +360,7 @@ Partial Public Class frm_Requisicao_Itens
 
     End Sub
 
-    Private Sub btn_Ajuda_Click(sender As Object, e As System.EventArgs)
+    Private Sub btn_Ajuda_Click(sender As Object, e As System.EventArgs) Handles btn_Ajuda.Click
 
         Try
 
@@ -374,7 +374,7 @@ Partial Public Class frm_Requisicao_Itens
 
     End Sub
 
-    Private Sub btn_Informacao_Click(sender As Object, e As System.EventArgs)
+    Private Sub btn_Informacao_Click(sender As Object, e As System.EventArgs) Handles btn_Informacao.Click
 
         Try
 
@@ -388,7 +388,7 @@ Partial Public Class frm_Requisicao_Itens
 
     End Sub
 
-    Private Sub btn_Sair_Click(sender As Object, e As System.EventArgs)
+    Private Sub btn_Sair_Click(sender As Object, e As System.EventArgs) Handles btn_Sair.Click
 
         Try
 
@@ -407,23 +407,23 @@ Partial Public Class frm_Requisicao_Itens
 #Region "Produto"
 
 
-    Private Sub txt_Produto_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Produto_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Produto.GotFocus
 
         Call ComFocus(Me, Me.txt_Produto, "Código do Produto.", 0)
 
     End Sub
 
-    Private Sub txt_Produto_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Produto_LostFocus(sender As Object, e As System.EventArgs) Handles txt_Produto.LostFocus
 
         Call SemFocus(Me, Me.txt_Produto, 1)
 
     End Sub
 
-    Private Sub txt_Produto_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Produto_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Produto.KeyPress
         e.KeyChar = Letras(e.KeyChar, True)
     End Sub
 
-    Private Sub txt_Produto_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Produto_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txt_Produto.KeyDown
 
         Try
 
@@ -441,7 +441,7 @@ Partial Public Class frm_Requisicao_Itens
 
     End Sub
 
-    Private Sub txt_Produto_Validating(sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Produto_Validating(sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Produto.Validating
 
         Try
 

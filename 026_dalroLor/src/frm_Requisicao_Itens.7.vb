@@ -88,7 +88,7 @@ Partial Public Class frm_Requisicao_Itens
         End Try
     End Sub
 
-    Private Sub txt_VlUnitario_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlUnitario_GotFocus(sender As Object, e As EventArgs) Handles txt_VlUnitario.GotFocus
 
         ComFocus(Me, txt_VlUnitario, "Valor Unitário.", 0)
 
@@ -99,16 +99,16 @@ Partial Public Class frm_Requisicao_Itens
         End If
     End Sub
 
-    Private Sub txt_VlUnitario_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_VlUnitario_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_VlUnitario.KeyPress
         ' Each keystroke is filtered by NumerosD, which also receives the text already in the box.
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), ActiveControl.Text))
     End Sub
 
-    Private Sub txt_VlUnitario_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlUnitario_LostFocus(sender As Object, e As EventArgs) Handles txt_VlUnitario.LostFocus
         SemFocus(Me, txt_VlUnitario, 1)
     End Sub
 
-    Private Sub txt_VlUnitario_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_VlUnitario_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_VlUnitario.Validating
         Try
             If txt_VlUnitario.Text = txt_DescCampo Then
                 Exit Sub
@@ -137,11 +137,11 @@ Partial Public Class frm_Requisicao_Itens
         End Try
     End Sub
 
-    Private Sub txt_NrQuantidade_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_NrQuantidade_GotFocus(sender As Object, e As EventArgs) Handles txt_NrQuantidade.GotFocus
         ComFocus(Me, txt_NrQuantidade, "Informa a Quantidade.", 0)
     End Sub
 
-    Private Sub txt_NrQuantidade_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_NrQuantidade_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_NrQuantidade.KeyPress
         ' X_Unidade_Inteira is set when a product is chosen. Whole-number units accept only
         ' digits, while other units allow decimals.
         If X_Unidade_Inteira Then
@@ -151,11 +151,11 @@ Partial Public Class frm_Requisicao_Itens
         End If
     End Sub
 
-    Private Sub txt_NrQuantidade_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_NrQuantidade_LostFocus(sender As Object, e As EventArgs) Handles txt_NrQuantidade.LostFocus
         SemFocus(Me, txt_NrQuantidade, 1)
     End Sub
 
-    Private Sub txt_NrQuantidade_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_NrQuantidade_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_NrQuantidade.Validating
         Try
 
             If txt_NrQuantidade.Text = txt_DescCampo Then
@@ -276,19 +276,19 @@ Partial Public Class frm_Requisicao_Itens
 
     End Sub
 
-    Private Sub txt_PrDesconto_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_PrDesconto_GotFocus(sender As Object, e As EventArgs) Handles txt_PrDesconto.GotFocus
         ComFocus(Me, txt_PrDesconto, "Percentual de Desconto.", 0)
     End Sub
 
-    Private Sub txt_PrDesconto_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_PrDesconto_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_PrDesconto.KeyPress
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), ActiveControl.Text))
     End Sub
 
-    Private Sub txt_PrDesconto_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_PrDesconto_LostFocus(sender As Object, e As EventArgs) Handles txt_PrDesconto.LostFocus
         SemFocus(Me, txt_PrDesconto, 1)
     End Sub
 
-    Private Sub txt_PrDesconto_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_PrDesconto_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_PrDesconto.Validating
 
         If txt_PrDesconto.Text = txt_DescCampo Then
             Exit Sub
@@ -404,11 +404,11 @@ Partial Public Class frm_Requisicao_Itens
 
     End Sub
 
-    Private Sub txt_Lote_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Lote_GotFocus(sender As Object, e As EventArgs) Handles txt_Lote.GotFocus
         ComFocus(Me, txt_Lote, "Código do Lote.", 0)
     End Sub
 
-    Private Sub txt_Lote_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Lote_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Lote.KeyDown
         Try
             ' The search key set in Cd_Campo_Pesq opens the same lot lookup as the button.
             If e.KeyCode = Cd_Campo_Pesq Then
@@ -422,15 +422,15 @@ Partial Public Class frm_Requisicao_Itens
         End Try
     End Sub
 
-    Private Sub txt_Lote_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Lote_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Lote.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Lote_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Lote_LostFocus(sender As Object, e As EventArgs) Handles txt_Lote.LostFocus
         SemFocus(Me, txt_Lote, 1)
     End Sub
 
-    Private Sub txt_Lote_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Lote_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Lote.Validating
         Try
 
             ' An empty lot shows the required-field error but does not cancel validation, so focus

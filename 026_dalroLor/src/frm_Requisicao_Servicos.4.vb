@@ -482,15 +482,15 @@ Partial Public Class frm_Requisicao_Servicos
         End Try
     End Sub
     '
-    Private Sub txt_Servico_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Servico_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Servico.GotFocus
         Call ComFocus(Me, txt_Servico, "Código do Serviço.", 0)
     End Sub
     '
-    Private Sub txt_Servico_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Servico_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Servico.LostFocus
         Call SemFocus(Me, txt_Servico, 1)
     End Sub
     '
-    Private Sub txt_Servico_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Servico_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Servico.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 End Class

@@ -89,7 +89,7 @@ Partial Public Class frm_Requisicao_Servicos
         End Try
 
     End Sub
-    Private Sub btn_Novo_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Novo_Click(sender As Object, e As EventArgs) Handles btn_Novo.Click
 
         Try
 
@@ -104,7 +104,7 @@ Partial Public Class frm_Requisicao_Servicos
 
     End Sub
 
-    Private Sub btn_Editar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Editar_Click(sender As Object, e As EventArgs) Handles btn_Editar.Click
 
         Try
 
@@ -117,7 +117,7 @@ Partial Public Class frm_Requisicao_Servicos
 
     End Sub
 
-    Private Sub btn_Pesquisar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Pesquisar_Click(sender As Object, e As EventArgs) Handles btn_Pesquisar.Click
 
         Try
 
@@ -132,7 +132,7 @@ Partial Public Class frm_Requisicao_Servicos
 
     End Sub
 
-    Private Sub btn_Imprimir_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Imprimir_Click(sender As Object, e As EventArgs) Handles btn_Imprimir.Click
 
         Try
 
@@ -144,7 +144,7 @@ Partial Public Class frm_Requisicao_Servicos
 
     End Sub
 
-    Private Sub btn_Salvar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Salvar_Click(sender As Object, e As EventArgs) Handles btn_Salvar.Click
 
         Try
 
@@ -156,7 +156,7 @@ Partial Public Class frm_Requisicao_Servicos
 
     End Sub
 
-    Private Sub btn_Cancelar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Cancelar_Click(sender As Object, e As EventArgs) Handles btn_Cancelar.Click
 
         Try
 
@@ -168,7 +168,7 @@ Partial Public Class frm_Requisicao_Servicos
 
     End Sub
 
-    Private Sub btn_Ajuda_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Ajuda_Click(sender As Object, e As EventArgs) Handles btn_Ajuda.Click
 
         Try
 
@@ -180,7 +180,7 @@ Partial Public Class frm_Requisicao_Servicos
 
     End Sub
 
-    Private Sub btn_Informacao_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Informacao_Click(sender As Object, e As EventArgs) Handles btn_Informacao.Click
 
         Try
 
@@ -192,7 +192,7 @@ Partial Public Class frm_Requisicao_Servicos
 
     End Sub
 
-    Private Sub btn_Sair_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Sair_Click(sender As Object, e As EventArgs) Handles btn_Sair.Click
 
         Try
 
@@ -204,29 +204,29 @@ Partial Public Class frm_Requisicao_Servicos
 
     End Sub
 
-    Private Sub txt_VlUnitario_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlUnitario_GotFocus(sender As Object, e As EventArgs) Handles txt_VlUnitario.GotFocus
 
         Call Procedures.ComFocus(Me, txt_VlUnitario, "Valor Unitário.", Procedures.Tipo_Controle.decimal_normal)
 
     End Sub
 
-    Private Sub txt_VlUnitario_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_VlUnitario_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_VlUnitario.KeyDown
 
     End Sub
 
-    Private Sub txt_VlUnitario_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_VlUnitario_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_VlUnitario.KeyPress
         ' ActiveControl is read instead of sender, so this relies on the key press arriving while
         ' this box has focus. NumerosD receives the current text along with the character.
         e.KeyChar = Convert.ToChar(Funcoes.NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_VlUnitario_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlUnitario_LostFocus(sender As Object, e As EventArgs) Handles txt_VlUnitario.LostFocus
 
         Call Procedures.SemFocus(Me, txt_VlUnitario, Procedures.Tipo_Controle.nao_tem)
 
     End Sub
 
-    Private Sub txt_VlUnitario_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_VlUnitario_Validating(sender As Object, e As CancelEventArgs) Handles txt_VlUnitario.Validating
 
         Try
             If txt_VlUnitario.Text = Variaveis.txt_DescCampo Then
@@ -248,24 +248,24 @@ Partial Public Class frm_Requisicao_Servicos
 
     End Sub
 
-    Private Sub txt_NrQuantidade_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_NrQuantidade_GotFocus(sender As Object, e As EventArgs) Handles txt_NrQuantidade.GotFocus
 
         Call Procedures.ComFocus(Me, txt_NrQuantidade, "Informa a Quantidade.", Procedures.Tipo_Controle.decimal_normal)
 
     End Sub
 
 
-    Private Sub txt_NrQuantidade_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_NrQuantidade_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_NrQuantidade.KeyPress
         e.KeyChar = Convert.ToChar(Funcoes.NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_NrQuantidade_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_NrQuantidade_LostFocus(sender As Object, e As EventArgs) Handles txt_NrQuantidade.LostFocus
 
         Call Procedures.SemFocus(Me, txt_NrQuantidade, Procedures.Tipo_Controle.nao_tem)
 
     End Sub
 
-    Private Sub txt_NrQuantidade_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_NrQuantidade_Validating(sender As Object, e As CancelEventArgs) Handles txt_NrQuantidade.Validating
 
         Try
             If txt_NrQuantidade.Text = Variaveis.txt_DescCampo Then
@@ -314,7 +314,7 @@ Partial Public Class frm_Requisicao_Servicos
         End Try
 
     End Sub
-    Private Sub txt_Servico_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Servico_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Servico.KeyDown
 
         Try
             If e.KeyCode = Variaveis.Cd_Campo_Pesq Then
@@ -327,7 +327,7 @@ Partial Public Class frm_Requisicao_Servicos
 
     End Sub
 
-    Private Sub dgv_Detalhamento_DoubleClick(sender As Object, e As EventArgs)
+    Private Sub dgv_Detalhamento_DoubleClick(sender As Object, e As EventArgs) Handles dgv_Detalhamento.DoubleClick
 
         Try
 

@@ -490,19 +490,19 @@ Partial Public Class frm_Tabela_Precos_Itens
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_PrLucroEstimado_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_PrLucroEstimado_GotFocus(sender As Object, e As System.EventArgs) Handles txt_PrLucroEstimado.GotFocus
         Call ComFocus(Me, txt_PrLucroEstimado, "Percentual de lucro estimado.", 0)
     End Sub
 
-    Private Sub txt_PrLucroEstimado_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_PrLucroEstimado_LostFocus(sender As Object, e As System.EventArgs) Handles txt_PrLucroEstimado.LostFocus
         Call SemFocus(Me, txt_PrLucroEstimado, 1)
     End Sub
 
-    Private Sub txt_PrLucroMinimoEstimado_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_PrLucroMinimoEstimado_GotFocus(sender As Object, e As System.EventArgs) Handles txt_PrLucroMinimoEstimado.GotFocus
         Call ComFocus(Me, txt_PrLucroMinimoEstimado, "Percentual de lucro mínimo Estimado.", 0)
     End Sub
 
-    Private Sub txt_PrLucroMinimoEstimado_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_PrLucroMinimoEstimado_LostFocus(sender As Object, e As System.EventArgs) Handles txt_PrLucroMinimoEstimado.LostFocus
         Call SemFocus(Me, txt_PrLucroMinimoEstimado, 1)
     End Sub
 

@@ -9,7 +9,7 @@ Partial Public Class frm_Usuarios_Acessos
     ''' Grants view access on every screen listed in the grid of the selected tab, for the user
     ''' whose code is shown in frm_Usuarios.lbl_Cod. Other permission columns are left unchanged.
     ''' </summary>
-    Private Sub btn_Visualizar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Visualizar_Click(sender As Object, e As EventArgs) Handles btn_Visualizar.Click
         Try
             ' DefaultButton2 makes "No" the default, so pressing Enter cancels without touching
             ' the database.

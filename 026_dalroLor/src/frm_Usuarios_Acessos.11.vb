@@ -7,7 +7,7 @@ Partial Public Class frm_Usuarios_Acessos
     ''' Grants the include permission to the user whose code is in frm_Usuarios.lbl_Cod, for every
     ''' form listed in the grid of the selected tab.
     ''' </summary>
-    Private Sub btn_Incluir_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Incluir_Click(sender As Object, e As EventArgs) Handles btn_Incluir.Click
         Try
 
             ' DefaultButton2 makes No the default button, so pressing Enter cancels without

@@ -26,7 +26,7 @@ Partial Public Class frm_Usuarios_Acessos
     ''' Gives edit permission on every form listed in the grid of the selected tab, for the user
     ''' whose code is shown in frm_Usuarios.lbl_Cod.
     ''' </summary>
-    Private Sub btn_Alterar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Alterar_Click(sender As Object, e As EventArgs) Handles btn_Alterar.Click
 
         Try
 

@@ -6,7 +6,7 @@ Partial Public Class frm_Usuarios_Acessos
 
     '
     '####################################################################################################################
-    Private Sub btn_Excluir_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btn_Excluir_Click(sender As System.Object, e As System.EventArgs) Handles btn_Excluir.Click
         ' Any failure (conversion, database or missing tab) goes to Trata_Erros with this method's
         ' name. The success message and the reload are then skipped.
         Try

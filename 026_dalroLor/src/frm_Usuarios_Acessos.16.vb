@@ -118,19 +118,19 @@ Partial Public Class frm_Usuarios_Acessos
 
 #Region "txt_CME"
 
-    Private Sub txt_CME_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_CME_GotFocus(sender As Object, e As EventArgs) Handles txt_CME.GotFocus
 
         Call ComFocus(Me, txt_CME, "Código da Natureza.")
 
     End Sub
 
-    Private Sub txt_CME_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_CME_LostFocus(sender As Object, e As EventArgs) Handles txt_CME.LostFocus
 
         Call SemFocus(Me, txt_CME)
 
     End Sub
 
-    Private Sub txt_CME_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_CME_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_CME.KeyDown
 
         Try
 
@@ -142,13 +142,13 @@ Partial Public Class frm_Usuarios_Acessos
 
     End Sub
 
-    Private Sub txt_CME_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_CME_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_CME.KeyPress
 
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
 
     End Sub
 
-    Private Sub txt_CME_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_CME_Validating(sender As Object, e As CancelEventArgs) Handles txt_CME.Validating
 
         Try
             If txt_CME.Text = "" Then
@@ -225,7 +225,7 @@ Partial Public Class frm_Usuarios_Acessos
 
     End Sub
 
-    Private Sub dgv_Natureza_Estoque_CellContentClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub dgv_Natureza_Estoque_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgv_Natureza_Estoque.CellContentClick
 
         Try
             If dgv_Natureza_Estoque.Columns(e.ColumnIndex).Name = "BTN_EXCLUIR_NATUREZA_ESTOQUE" Then

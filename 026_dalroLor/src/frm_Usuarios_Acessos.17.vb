@@ -3,7 +3,7 @@ Imports ADODB
 Partial Public Class frm_Usuarios_Acessos
     Inherits System.Windows.Forms.Form
 
-    Private Sub dgv_Acessos_Compras_EditingControlShowing(sender As Object, e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgv_Acessos_Compras_EditingControlShowing(sender As Object, e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Compras.EditingControlShowing
 
         ' Only the editor for column 9 gets the Grid_Numeros key handler; the index must follow
         ' the grid's column order.
@@ -13,7 +13,7 @@ Partial Public Class frm_Usuarios_Acessos
 
     End Sub
 
-    Private Sub dgv_Acessos_Contabilidade_EditingControlShowing(sender As Object, e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgv_Acessos_Contabilidade_EditingControlShowing(sender As Object, e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Contabilidade.EditingControlShowing
 
         If CType(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then ' index of column
             AddHandler e.Control.KeyPress, AddressOf Grid_Numeros
@@ -21,7 +21,7 @@ Partial Public Class frm_Usuarios_Acessos
 
     End Sub
 
-    Private Sub dgv_Acessos_CTE_EditingControlShowing(sender As Object, e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgv_Acessos_CTE_EditingControlShowing(sender As Object, e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_CTE.EditingControlShowing
 
         If CType(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then ' index of column
             AddHandler e.Control.KeyPress, AddressOf Grid_Numeros
@@ -29,7 +29,7 @@ Partial Public Class frm_Usuarios_Acessos
 
     End Sub
 
-    Private Sub dgv_Acessos_Estoque_EditingControlShowing(sender As Object, e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgv_Acessos_Estoque_EditingControlShowing(sender As Object, e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Estoque.EditingControlShowing
 
         If CType(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then ' index of column
             AddHandler e.Control.KeyPress, AddressOf Grid_Numeros
@@ -37,7 +37,7 @@ Partial Public Class frm_Usuarios_Acessos
 
     End Sub
 
-    Private Sub dgv_Acessos_Exportacao_EditingControlShowing(sender As Object, e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgv_Acessos_Exportacao_EditingControlShowing(sender As Object, e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Exportacao.EditingControlShowing
 
         If CType(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then ' index of column
             AddHandler e.Control.KeyPress, AddressOf Grid_Numeros
@@ -53,7 +53,7 @@ Partial Public Class frm_Usuarios_Acessos
 
     End Sub
 
-    Private Sub dgv_Acessos_Gerenciador_EditingControlShowing(sender As Object, e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgv_Acessos_Gerenciador_EditingControlShowing(sender As Object, e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Gerenciador.EditingControlShowing
 
         If CType(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then ' index of column
             AddHandler e.Control.KeyPress, AddressOf Grid_Numeros
@@ -61,7 +61,7 @@ Partial Public Class frm_Usuarios_Acessos
 
     End Sub
 
-    Private Sub dgv_Acessos_NFE_EditingControlShowing(sender As Object, e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgv_Acessos_NFE_EditingControlShowing(sender As Object, e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_NFE.EditingControlShowing
 
         If CType(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then ' index of column
             AddHandler e.Control.KeyPress, AddressOf Grid_Numeros
@@ -373,7 +373,7 @@ Partial Public Class frm_Usuarios_Acessos
 
     End Sub
 
-    Private Sub btn_Grava_Empresa_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Grava_Empresa_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Grava_Empresa.Click
 
         Try
 

@@ -340,7 +340,7 @@ Partial Public Class frm_Usuarios_Acessos
     ''' was loaded. Module tabs reload through Pesquisar, and the other tabs use their own loaders.
     ''' Tabs are identified by caption text.
     ''' </summary>
-    Private Sub tab_Acessos_Click(sender As Object, e As EventArgs)
+    Private Sub tab_Acessos_Click(sender As Object, e As EventArgs) Handles tab_Acessos.Click
         If (dgv_Acessos_Ajuda.RowCount <= 0 And tab_Acessos.SelectedTab.Text = "Ajuda") Then
             Pesquisar()
         ElseIf (dgv_Acessos_Faturamento.RowCount <= 0 And tab_Acessos.SelectedTab.Text = "Faturamento") Then

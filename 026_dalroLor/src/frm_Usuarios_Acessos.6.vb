@@ -1,7 +1,7 @@
 Partial Class frm_Usuarios_Acessos
     Inherits System.Windows.Forms.Form
 
-    Private Sub btn_Salvar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Salvar_Click(sender As Object, e As EventArgs) Handles btn_Salvar.Click
         Try
             Loading_Inicia(False)
 

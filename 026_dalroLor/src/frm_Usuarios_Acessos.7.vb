@@ -14,11 +14,11 @@ Partial Public Class frm_Usuarios_Acessos
 
 #Region "[ PESQUISAR/SAIR/TODOS ]"
 
-    Private Sub btn_Pesquisar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Pesquisar_Click(sender As Object, e As EventArgs) Handles btn_Pesquisar.Click
         Pesquisar()
     End Sub
 
-    Private Sub btn_Sair_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Sair_Click(sender As Object, e As EventArgs) Handles btn_Sair.Click
         Try
             ' This sends the key configured for Cd_Sair instead of closing directly.
             ' Busca_Descricao_Tecla gives the key name, and the braces make SendKeys treat it as a
@@ -35,7 +35,7 @@ Partial Public Class frm_Usuarios_Acessos
     ''' This grants every right on every form listed in the selected tab to the user whose code is
     ''' in frm_Usuarios.lbl_Cod. Only the visible tab is affected.
     ''' </summary>
-    Private Sub btn_Todos_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Todos_Click(sender As Object, e As EventArgs) Handles btn_Todos.Click
         Try
             ' The default button is No, so pressing Enter by reflex cancels this screen-wide
             ' grant.

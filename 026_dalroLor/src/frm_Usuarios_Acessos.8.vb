@@ -7,7 +7,7 @@ Partial Public Class frm_Usuarios_Acessos
     ''' Rows are updated, never inserted, so a screen with no permission row for this user stays
     ''' without one.
     ''' </summary>
-    Private Sub btn_Nenhum_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Nenhum_Click(sender As Object, e As EventArgs) Handles btn_Nenhum.Click
         Try
             ' The default button is No, so pressing Enter cancels. Answering No leaves before any
             ' change is made.

@@ -5,7 +5,7 @@ Partial Public Class frm_Usuarios_Acessos
     ''' Grants X_ACESSO = 1 to every form listed on the selected tab for the user whose code is in
     ''' frm_Usuarios.lbl_Cod. Checkbox states in the grid are ignored. Every row is granted.
     ''' </summary>
-    Private Sub btn_Acesso_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Acesso_Click(sender As Object, e As EventArgs) Handles btn_Acesso.Click
         Try
             ' DefaultButton2 makes No the default button, so pressing Enter cancels instead of
             ' confirming.

@@ -4,7 +4,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
     Inherits System.Windows.Forms.Form
 
     ''Torna Visivel
-    Private Sub btn_Visualizar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Visualizar_Click(sender As Object, e As EventArgs) Handles btn_Visualizar.Click
         ' Sets X_VISUALIZAR to 1 for every screen listed in the grid of the selected tab, for the
         ' user shown on frm_Usuarios and the company and branch typed on this form. Existing
         ' permission rows are only updated, never inserted, so a screen with no row for that user,

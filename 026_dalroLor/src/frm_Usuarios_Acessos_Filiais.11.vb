@@ -8,7 +8,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
     ''' frm_Usuarios and the company and branch typed here. All statements for the tab go to the
     ''' database in one Execute.
     ''' </summary>
-    Private Sub btn_Incluir_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Incluir_Click(sender As Object, e As EventArgs) Handles btn_Incluir.Click
 
         Try
 

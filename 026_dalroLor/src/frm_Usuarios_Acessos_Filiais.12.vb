@@ -2,7 +2,7 @@ Imports ADODB
 Partial Public Class frm_Usuarios_Acessos_Filiais
     Inherits System.Windows.Forms.Form
 
-    Private Sub btn_Alterar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Alterar_Click(sender As Object, e As EventArgs) Handles btn_Alterar.Click
         Try
             ' DefaultButton2 makes No the default button, so pressing Enter cancels rather than
             ' confirms.

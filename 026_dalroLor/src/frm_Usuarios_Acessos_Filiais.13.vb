@@ -23,7 +23,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
     ''' Marks every screen permission on the selected module tab with X_EXCLUIR = 1 for the user,
     ''' company and branch shown. The rows are flagged, not deleted.
     ''' </summary>
-    Private Sub btn_Excluir_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Excluir_Click(sender As Object, e As EventArgs) Handles btn_Excluir.Click
         Try
 
             ' The second button (No) is the default, so pressing Enter cancels.

@@ -177,19 +177,19 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
     End Function
 
-    Private Sub txt_CME_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_CME_GotFocus(sender As Object, e As EventArgs) Handles txt_CME.GotFocus
 
         Call Procedures.ComFocus(Me, txt_CME, "Código da Natureza.", 0)
 
     End Sub
 
-    Private Sub txt_CME_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_CME_LostFocus(sender As Object, e As EventArgs) Handles txt_CME.LostFocus
 
         Call Procedures.SemFocus(Me, txt_CME, 1)
 
     End Sub
 
-    Private Sub txt_CME_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_CME_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_CME.KeyDown
 
         Try
 
@@ -207,7 +207,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
     End Sub
 
-    Private Sub txt_CME_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_CME_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_CME.KeyPress
 
         ' The typed character is replaced by the character code that Numeros returns, rather than
         ' being rejected through e.Handled.

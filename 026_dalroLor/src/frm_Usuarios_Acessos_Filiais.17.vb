@@ -4,7 +4,7 @@ Imports ADODB
 Partial Public Class frm_Usuarios_Acessos_Filiais
     Inherits System.Windows.Forms.Form
 
-    Private Sub txt_CME_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_CME_Validating(sender As Object, e As CancelEventArgs) Handles txt_CME.Validating
 
         Try
 
@@ -106,7 +106,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
     End Sub
 
-    Private Sub dgv_Natureza_Estoque_CellContentClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub dgv_Natureza_Estoque_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgv_Natureza_Estoque.CellContentClick
 
         Try
 
@@ -133,7 +133,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
     End Sub
 
-    Private Sub dgv_Acessos_Faturamento_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgv_Acessos_Faturamento_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Faturamento.EditingControlShowing
 
         If DirectCast(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
 
@@ -143,7 +143,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
     End Sub
 
-    Private Sub dgv_Acessos_Administracao_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgv_Acessos_Administracao_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Administracao.EditingControlShowing
 
         If DirectCast(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
 
@@ -153,7 +153,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
     End Sub
 
-    Private Sub dgv_Acessos_Agricola_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgv_Acessos_Agricola_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Agricola.EditingControlShowing
 
         If DirectCast(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
 
@@ -163,7 +163,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
     End Sub
 
-    Private Sub dgv_Acessos_Compras_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgv_Acessos_Compras_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Compras.EditingControlShowing
 
         If DirectCast(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
 
@@ -173,7 +173,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
     End Sub
 
-    Private Sub dgv_Acessos_Contabilidade_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgv_Acessos_Contabilidade_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Contabilidade.EditingControlShowing
 
         If DirectCast(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
 
@@ -183,7 +183,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
     End Sub
 
-    Private Sub dgv_Acessos_CTE_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgv_Acessos_CTE_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_CTE.EditingControlShowing
 
         If DirectCast(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
 
@@ -193,7 +193,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
     End Sub
 
-    Private Sub dgv_Acessos_Estoque_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgv_Acessos_Estoque_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Estoque.EditingControlShowing
 
         If DirectCast(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
 
@@ -203,7 +203,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
     End Sub
 
-    Private Sub dgv_Acessos_Exportacao_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgv_Acessos_Exportacao_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Exportacao.EditingControlShowing
 
         If DirectCast(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
 
@@ -213,7 +213,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
     End Sub
 
-    Private Sub dgv_Acessos_Financeiro_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgv_Acessos_Financeiro_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Financeiro.EditingControlShowing
 
         If DirectCast(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
 
@@ -223,7 +223,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
     End Sub
 
-    Private Sub dgv_Acessos_Gerenciador_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgv_Acessos_Gerenciador_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Gerenciador.EditingControlShowing
 
         If DirectCast(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
 
@@ -233,7 +233,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
     End Sub
 
-    Private Sub dgv_Acessos_NFE_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgv_Acessos_NFE_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_NFE.EditingControlShowing
 
         If DirectCast(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
 
@@ -243,21 +243,21 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
     End Sub
 
-    Private Sub txt_Empresa_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Empresa_GotFocus(sender As Object, e As EventArgs) Handles txt_Empresa.GotFocus
         ComFocus(Me, txt_Empresa, "Código da Empresa.", 1)
     End Sub
 
-    Private Sub txt_Empresa_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Empresa_LostFocus(sender As Object, e As EventArgs) Handles txt_Empresa.LostFocus
         SemFocus(Me, txt_Empresa, 1)
     End Sub
 
-    Private Sub txt_Empresa_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Empresa_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Empresa.KeyPress
 
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
 
     End Sub
 
-    Private Sub txt_Empresa_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Empresa_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Empresa.KeyDown
 
         Try
 
@@ -271,7 +271,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
     End Sub
 
-    Private Sub txt_Empresa_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_Empresa_Validating(sender As Object, e As CancelEventArgs) Handles txt_Empresa.Validating
 
         Try
 
@@ -339,21 +339,21 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
         End Try
     End Sub
 
-    Private Sub txt_Filial_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Filial_GotFocus(sender As Object, e As EventArgs) Handles txt_Filial.GotFocus
         ComFocus(Me, txt_Filial, "Código da Filial.", 1)
     End Sub
 
-    Private Sub txt_Filial_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Filial_LostFocus(sender As Object, e As EventArgs) Handles txt_Filial.LostFocus
         SemFocus(Me, txt_Filial, 1)
     End Sub
 
-    Private Sub txt_Filial_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Filial_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Filial.KeyPress
 
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
 
     End Sub
 
-    Private Sub txt_Filial_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Filial_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Filial.KeyDown
 
         Try
 
@@ -367,7 +367,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
     End Sub
 
-    Private Sub txt_Filial_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_Filial_Validating(sender As Object, e As CancelEventArgs) Handles txt_Filial.Validating
 
         Try
 
@@ -435,7 +435,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
         End Try
     End Sub
 
-    Private Sub btn_Grava_Filial_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Grava_Filial_Click(sender As Object, e As EventArgs) Handles btn_Grava_Filial.Click
 
         Try
 
@@ -474,7 +474,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
     End Sub
 
-    Private Sub dgv_Filial_CellContentClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub dgv_Filial_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgv_Filial.CellContentClick
 
         Try
 
@@ -503,7 +503,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
     End Sub
 
-    Private Sub btn_Grava_Empresa_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Grava_Empresa_Click(sender As Object, e As EventArgs) Handles btn_Grava_Empresa.Click
 
         Try
 

@@ -3,7 +3,7 @@ Imports ADODB
 Partial Public Class frm_Usuarios_Acessos_Filiais
     Inherits System.Windows.Forms.Form
 
-    Private Sub dgv_Empresas_CellContentClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub dgv_Empresas_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgv_Empresas.CellContentClick
         Try
 
             If dgv_Empresas.Columns(e.ColumnIndex).Name = "BTN_EXCLUIR_EMPRESA" Then
@@ -31,15 +31,15 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
     End Sub
 
 #Region "LANCAMENTO DE CONTAS CORRENTES"
-    Private Sub txt_Conta_Corrente_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Conta_Corrente_GotFocus(sender As Object, e As EventArgs) Handles txt_Conta_Corrente.GotFocus
         Call ComFocus(Me, txt_Conta_Corrente, "Código da Conta Corrente.", 0)
     End Sub
 
-    Private Sub txt_Conta_Corrente_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Conta_Corrente_LostFocus(sender As Object, e As EventArgs) Handles txt_Conta_Corrente.LostFocus
         Call SemFocus(Me, txt_Conta_Corrente, 1)
     End Sub
 
-    Private Sub txt_Conta_Corrente_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Conta_Corrente_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Conta_Corrente.KeyDown
         Try
             If e.KeyCode = Cd_Campo_Pesq Then
                 Call btn_Conta_Corrente_Click(sender, e)
@@ -49,11 +49,11 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
         End Try
     End Sub
 
-    Private Sub txt_Conta_Corrente_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Conta_Corrente_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Conta_Corrente.KeyPress
         e.KeyChar = Convert.ToChar(Funcoes.Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_Conta_Corrente_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Conta_Corrente_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Conta_Corrente.Validating
         Try
             If txt_Conta_Corrente.Text = "" Then
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Corrente, "Código da Conta Corrente é Obrigatório.", ErrorIconAlignment.MiddleLeft)
@@ -116,7 +116,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
         End Try
     End Sub
 
-    Private Sub btn_Adiciona_Conta_Corrente_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Adiciona_Conta_Corrente_Click(sender As Object, e As EventArgs) Handles btn_Adiciona_Conta_Corrente.Click
         Try
 
             If IsNumeric(txt_Conta_Corrente.Text) = False Then
@@ -152,7 +152,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
         End Try
     End Sub
 
-    Private Sub dgv_Conta_Corrente_CellContentClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub dgv_Conta_Corrente_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgv_Conta_Corrente.CellContentClick
         Try
 
             If dgv_Conta_Corrente.Columns(e.ColumnIndex).Name = "BTN_EXCLUIR_CONTA_CORRENTE" Then
@@ -180,35 +180,35 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
     End Sub
 #End Region
 
-    Private Sub txt_VlMaximo_BaixaCP_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlMaximo_BaixaCP_GotFocus(sender As Object, e As EventArgs) Handles txt_VlMaximo_BaixaCP.GotFocus
         Call ComFocus(Me, txt_VlMaximo_BaixaCP, "Valor Máximo Baixa Contas a Pagar.", 0)
     End Sub
 
-    Private Sub txt_VlMaximo_BaixaCP_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_VlMaximo_BaixaCP_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_VlMaximo_BaixaCP.KeyPress
         e.KeyChar = Convert.ToChar(Funcoes.NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_VlMaximo_BaixaCP_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlMaximo_BaixaCP_LostFocus(sender As Object, e As EventArgs) Handles txt_VlMaximo_BaixaCP.LostFocus
         Call SemFocus(Me, txt_VlMaximo_BaixaCP, 1)
     End Sub
 
-    Private Sub txt_VlMaximo_BaixaCP_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_VlMaximo_BaixaCP_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_VlMaximo_BaixaCP.Validating
         Call Formata_Campos()
     End Sub
 
-    Private Sub txt_VlMaximo_BaixaCR_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlMaximo_BaixaCR_GotFocus(sender As Object, e As EventArgs) Handles txt_VlMaximo_BaixaCR.GotFocus
         Call ComFocus(Me, txt_VlMaximo_BaixaCR, "Valor Máximo Baixa Contas a Receber.", 0)
     End Sub
 
-    Private Sub txt_VlMaximo_BaixaCR_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_VlMaximo_BaixaCR_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_VlMaximo_BaixaCR.KeyPress
         e.KeyChar = Convert.ToChar(Funcoes.NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_VlMaximo_BaixaCR_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlMaximo_BaixaCR_LostFocus(sender As Object, e As EventArgs) Handles txt_VlMaximo_BaixaCR.LostFocus
         Call SemFocus(Me, txt_VlMaximo_BaixaCR, 1)
     End Sub
 
-    Private Sub txt_VlMaximo_BaixaCR_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_VlMaximo_BaixaCR_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_VlMaximo_BaixaCR.Validating
         Call Formata_Campos()
     End Sub
 

@@ -7,7 +7,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
 #Region "SALVAR"
 
-    Private Sub btn_Salvar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Salvar_Click(sender As Object, e As EventArgs) Handles btn_Salvar.Click
         Try
 
             Loading_Inicia(False)

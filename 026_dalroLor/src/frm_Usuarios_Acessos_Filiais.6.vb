@@ -1,7 +1,7 @@
 Partial Public Class frm_Usuarios_Acessos_Filiais
     Inherits System.Windows.Forms.Form
 
-    Private Sub btn_Pesquisar_Click(ByVal sender As Object, e As EventArgs)
+    Private Sub btn_Pesquisar_Click(ByVal sender As Object, e As EventArgs) Handles btn_Pesquisar.Click
         Call Pesquisar()
     End Sub
 
@@ -10,7 +10,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
     ''' so renaming a caption stops that grid from loading. A load that returns no rows leaves the
     ''' grid empty and runs again on every click.
     ''' </summary>
-    Private Sub tab_Acessos_Click(sender As Object, e As EventArgs)
+    Private Sub tab_Acessos_Click(sender As Object, e As EventArgs) Handles tab_Acessos.Click
         If (dgv_Acessos_Ajuda.RowCount <= 0) And (tab_Acessos.SelectedTab.Text = "Ajuda") Then
             Call Pesquisar()
         End If
@@ -80,7 +80,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
     End Sub
 
-    Private Sub btn_Sair_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Sair_Click(sender As Object, e As EventArgs) Handles btn_Sair.Click
         Try
             ' Exit is raised as a keystroke, so it takes the same path as pressing the exit key.
             ' The braces make SendKeys read the returned name as a named key, not literal text.

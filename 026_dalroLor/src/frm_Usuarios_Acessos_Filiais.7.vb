@@ -7,7 +7,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
     ''' the two permission text boxes. These are UPDATE statements only, so a screen with no
     ''' existing row for that user, company and branch is left without permissions.
     ''' </summary>
-    Private Sub btn_Todos_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Todos_Click(sender As Object, e As EventArgs) Handles btn_Todos.Click
         Try
             ' DefaultButton2 makes "No" the default button, so pressing Enter cancels the
             ' operation instead of confirming it.

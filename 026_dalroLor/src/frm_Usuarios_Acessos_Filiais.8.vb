@@ -15,7 +15,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
     ''' comes from frm_Usuarios.lbl_Cod, and the company and branch come from the two permission
     ''' text boxes.
     ''' </summary>
-    Private Sub btn_Nenhum_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Nenhum_Click(sender As Object, e As EventArgs) Handles btn_Nenhum.Click
 
         Try
 

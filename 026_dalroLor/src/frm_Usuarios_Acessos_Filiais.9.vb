@@ -8,7 +8,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
     ''' Grants access to every form listed on the selected module tab, for the user open in
     ''' frm_Usuarios and the company and branch typed in the two permission boxes.
     ''' </summary>
-    Private Sub btn_Acesso_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Acesso_Click(sender As Object, e As EventArgs) Handles btn_Acesso.Click
 
         Try
             ' No is the default button, so pressing Enter cancels without touching the database.

@@ -7,7 +7,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
     ''' Grants the insert right to the group in frm_Usuarios_Grupo.lbl_Cod on every form listed in
     ''' the active tab's grid, whatever that row's checkbox shows. It then reloads the list.
     ''' </summary>
-    Private Sub btn_Incluir_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub btn_Incluir_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btn_Incluir.Click
         Try
             Dim i As Integer = 0
             Dim Controle_SQL As String = ""

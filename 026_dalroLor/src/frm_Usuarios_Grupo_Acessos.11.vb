@@ -7,7 +7,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
     ''' Gives the current group edit rights on every form listed in the open module tab, then
     ''' reloads the grid. The group code is read from lbl_Cod on frm_Usuarios_Grupo.
     ''' </summary>
-    Private Sub btn_Alterar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Alterar_Click(sender As Object, e As EventArgs) Handles btn_Alterar.Click
         Try
 
             ' Script gathers one statement per grid row, so it must start empty for each click.

@@ -9,7 +9,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
     ''' Revokes the group's screen permissions listed in the grid of the selected module tab, then
     ''' reloads. The group is the code shown in frm_Usuarios_Grupo.lbl_Cod.
     ''' </summary>
-    Private Sub btn_Excluir_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Excluir_Click(sender As Object, e As EventArgs) Handles btn_Excluir.Click
 
         Try
 
@@ -176,15 +176,15 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
 
     End Sub
 
-    Private Sub txt_CME_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_CME_GotFocus(sender As Object, e As EventArgs) Handles txt_CME.GotFocus
         ComFocus(Me, txt_CME, "Código da Natureza.", 0)
     End Sub
 
-    Private Sub txt_CME_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_CME_LostFocus(sender As Object, e As EventArgs) Handles txt_CME.LostFocus
         SemFocus(Me, txt_CME, 1)
     End Sub
 
-    Private Sub txt_CME_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_CME_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_CME.KeyDown
         Try
             ' The Cd_Campo_Pesq key opens the same search as the button.
             If e.KeyCode = Cd_Campo_Pesq Then btn_CME_Click(sender, e)
@@ -195,7 +195,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
         End Try
     End Sub
 
-    Private Sub txt_CME_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_CME_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_CME.KeyPress
         ' Numeros returns the character code to keep, and that replaces the typed key.
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
@@ -204,7 +204,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
     ''' Looks up the typed nature code and shows its description in lbl_CME. Only an unknown code
     ''' keeps focus in the field. Empty or non-numeric input shows the error but lets focus leave.
     ''' </summary>
-    Private Sub txt_CME_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_CME_Validating(sender As Object, e As CancelEventArgs) Handles txt_CME.Validating
 
         Try
 
@@ -359,7 +359,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
 
     End Sub
 
-    Private Sub dgv_Natureza_Estoque_CellContentClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub dgv_Natureza_Estoque_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgv_Natureza_Estoque.CellContentClick
 
         Try
 
@@ -391,7 +391,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
 
     End Sub
 
-    Private Sub dgv_Acessos_Faturamento_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgv_Acessos_Faturamento_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Faturamento.EditingControlShowing
 
         Dim dgvXX As DataGridView = CType(sender, DataGridView)
 
@@ -410,7 +410,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
 
     End Sub
 
-    Private Sub dgv_Acessos_Administracao_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgv_Acessos_Administracao_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Administracao.EditingControlShowing
 
         Dim dgvXX As DataGridView = CType(sender, DataGridView)
 
@@ -426,7 +426,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
 
     End Sub
 
-    Private Sub dgv_Acessos_Agricola_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgv_Acessos_Agricola_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Agricola.EditingControlShowing
 
         Dim dgvXX As DataGridView = CType(sender, DataGridView)
 
@@ -442,7 +442,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
 
     End Sub
 
-    Private Sub dgv_Acessos_Compras_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgv_Acessos_Compras_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Compras.EditingControlShowing
 
         Dim dgvXX As DataGridView = CType(sender, DataGridView)
 
@@ -458,7 +458,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
 
     End Sub
 
-    Private Sub dgv_Acessos_Contabilidade_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgv_Acessos_Contabilidade_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Contabilidade.EditingControlShowing
         Dim dgvXX As DataGridView = CType(sender, DataGridView)
 
         With dgvXX

@@ -7,37 +7,37 @@ Imports Mivorio.Empresarial.UI
 Partial Public Class frm_Usuarios_Grupo_Acessos
     Inherits System.Windows.Forms.Form
 
-    Private Sub dgv_Acessos_CTE_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgv_Acessos_CTE_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_CTE.EditingControlShowing
         If CType(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
             AddHandler e.Control.KeyPress, AddressOf Grid_Numeros
         End If
     End Sub
 
-    Private Sub dgv_Acessos_Estoque_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgv_Acessos_Estoque_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Estoque.EditingControlShowing
         If CType(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
             AddHandler e.Control.KeyPress, AddressOf Grid_Numeros
         End If
     End Sub
 
-    Private Sub dgv_Acessos_Exportacao_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgv_Acessos_Exportacao_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Exportacao.EditingControlShowing
         If CType(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
             AddHandler e.Control.KeyPress, AddressOf Grid_Numeros
         End If
     End Sub
 
-    Private Sub dgv_Acessos_Financeiro_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgv_Acessos_Financeiro_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Financeiro.EditingControlShowing
         If CType(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
             AddHandler e.Control.KeyPress, AddressOf Grid_Numeros
         End If
     End Sub
 
-    Private Sub dgv_Acessos_Gerenciador_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgv_Acessos_Gerenciador_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Gerenciador.EditingControlShowing
         If CType(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
             AddHandler e.Control.KeyPress, AddressOf Grid_Numeros
         End If
     End Sub
 
-    Private Sub dgv_Acessos_NFE_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgv_Acessos_NFE_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_NFE.EditingControlShowing
         If CType(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
             AddHandler e.Control.KeyPress, AddressOf Grid_Numeros
         End If
@@ -45,25 +45,25 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
 
 #Region "Empresas"
 
-    Private Sub txt_Empresa_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Empresa_GotFocus(sender As Object, e As EventArgs) Handles txt_Empresa.GotFocus
 
         Call ComFocus(Me, txt_Empresa, "Código da Empresa.", 1)
 
     End Sub
 
-    Private Sub txt_Empresa_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Empresa_LostFocus(sender As Object, e As EventArgs) Handles txt_Empresa.LostFocus
 
         Call SemFocus(Me, txt_Empresa, 1)
 
     End Sub
 
-    Private Sub txt_Empresa_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Empresa_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Empresa.KeyPress
 
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
 
     End Sub
 
-    Private Sub txt_Empresa_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Empresa_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Empresa.KeyDown
 
         Try
 
@@ -76,7 +76,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
 
     End Sub
 
-    Private Sub txt_Empresa_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Empresa_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Empresa.Validating
 
         Try
 
@@ -152,25 +152,25 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
 
 #Region "Filiais"
 
-    Private Sub txt_Filial_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Filial_GotFocus(sender As Object, e As EventArgs) Handles txt_Filial.GotFocus
 
         Call ComFocus(Me, txt_Filial, "Código da Filial.", 1)
 
     End Sub
 
-    Private Sub txt_Filial_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Filial_LostFocus(sender As Object, e As EventArgs) Handles txt_Filial.LostFocus
 
         Call SemFocus(Me, txt_Filial, 1)
 
     End Sub
 
-    Private Sub txt_Filial_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Filial_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Filial.KeyPress
 
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
 
     End Sub
 
-    Private Sub txt_Filial_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Filial_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Filial.KeyDown
 
         Try
 
@@ -183,7 +183,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
 
     End Sub
 
-    Private Sub txt_Filial_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Filial_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Filial.Validating
 
         Try
 
@@ -254,7 +254,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
 
     End Sub
 
-    Private Sub btn_Grava_Filial_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Grava_Filial_Click(sender As Object, e As EventArgs) Handles btn_Grava_Filial.Click
 
         Try
 
@@ -289,7 +289,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
 
     End Sub
 
-    Private Sub dgv_Filial_CellContentClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub dgv_Filial_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgv_Filial.CellContentClick
 
         Try
 
@@ -321,7 +321,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
 
 #End Region
 
-    Private Sub btn_Grava_Empresa_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Grava_Empresa_Click(sender As Object, e As EventArgs) Handles btn_Grava_Empresa.Click
 
         Try
 
@@ -356,7 +356,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
 
     End Sub
 
-    Private Sub dgv_Empresas_CellContentClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub dgv_Empresas_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgv_Empresas.CellContentClick
 
         Try
 
@@ -388,19 +388,19 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
 
 #Region "Conta Corrente"
 
-    Private Sub txt_Conta_Corrente_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Conta_Corrente_GotFocus(sender As Object, e As EventArgs) Handles txt_Conta_Corrente.GotFocus
 
         Call ComFocus(Me, txt_Conta_Corrente, "Código da Conta Corrente.", 0)
 
     End Sub
 
-    Private Sub txt_Conta_Corrente_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Conta_Corrente_LostFocus(sender As Object, e As EventArgs) Handles txt_Conta_Corrente.LostFocus
 
         Call SemFocus(Me, txt_Conta_Corrente, 1)
 
     End Sub
 
-    Private Sub txt_Conta_Corrente_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Conta_Corrente_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Conta_Corrente.KeyDown
 
         Try
 
@@ -413,13 +413,13 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
 
     End Sub
 
-    Private Sub txt_Conta_Corrente_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Conta_Corrente_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Conta_Corrente.KeyPress
 
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
 
     End Sub
 
-    Private Sub txt_Conta_Corrente_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_Conta_Corrente_Validating(sender As Object, e As CancelEventArgs) Handles txt_Conta_Corrente.Validating
 
         Try
 
@@ -490,7 +490,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
 
     End Sub
 
-    Private Sub btn_Adiciona_Conta_Corrente_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Adiciona_Conta_Corrente_Click(sender As Object, e As EventArgs) Handles btn_Adiciona_Conta_Corrente.Click
 
         Try
 

@@ -4,7 +4,7 @@ Imports System.Windows.Forms
 Partial Public Class frm_Usuarios_Grupo_Acessos
     Inherits System.Windows.Forms.Form
 
-    Private Sub dgv_Conta_Corrente_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub dgv_Conta_Corrente_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgv_Conta_Corrente.CellContentClick
         Try
 
             Dim Msg As Integer
@@ -51,34 +51,34 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
         End Try
     End Sub
 
-    Private Sub txt_VlMaximo_BaixaCP_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_VlMaximo_BaixaCP_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_VlMaximo_BaixaCP.GotFocus
         Call ComFocus(Me, txt_VlMaximo_BaixaCP, "Valor Máximo Baixa Contas a Pagar.", 0)
     End Sub
-    Private Sub txt_VlMaximo_BaixaCP_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_VlMaximo_BaixaCP_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_VlMaximo_BaixaCP.KeyPress
         ' The typed key is replaced by the value NumerosD returns for the key code and the current
         ' text. The text is read from the focused control, which is this box while it receives
         ' keys.
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
-    Private Sub txt_VlMaximo_BaixaCP_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_VlMaximo_BaixaCP_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_VlMaximo_BaixaCP.LostFocus
         Call SemFocus(Me, txt_VlMaximo_BaixaCP, 1)
     End Sub
-    Private Sub txt_VlMaximo_BaixaCP_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_VlMaximo_BaixaCP_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_VlMaximo_BaixaCP.Validating
         ' Each limit field calls Formata_Campos on Validating, so the limits are reformatted
         ' whenever one of them is left.
         Call Formata_Campos()
     End Sub
 
-    Private Sub txt_VlMaximo_BaixaCR_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_VlMaximo_BaixaCR_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_VlMaximo_BaixaCR.GotFocus
         Call ComFocus(Me, txt_VlMaximo_BaixaCR, "Valor Máximo Baixa Contas a Receber.", 0)
     End Sub
-    Private Sub txt_VlMaximo_BaixaCR_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_VlMaximo_BaixaCR_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_VlMaximo_BaixaCR.KeyPress
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
-    Private Sub txt_VlMaximo_BaixaCR_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_VlMaximo_BaixaCR_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_VlMaximo_BaixaCR.LostFocus
         Call SemFocus(Me, txt_VlMaximo_BaixaCR, 1)
     End Sub
-    Private Sub txt_VlMaximo_BaixaCR_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_VlMaximo_BaixaCR_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_VlMaximo_BaixaCR.Validating
         Call Formata_Campos()
     End Sub
 

@@ -8,7 +8,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
 
 #Region " CÓDIGO PARA SALVAR OS DADOS DO REGISTRO NOS ACESSOS "
 
-    Private Sub btn_Salvar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Salvar_Click(sender As Object, e As EventArgs) Handles btn_Salvar.Click
 
         ' Any exception in any step goes to Trata_Erros, and the confirmation and Close are
         ' skipped, so the form stays open. Statements that already ran stay in the database. A

@@ -8,7 +8,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
     ''' <summary>
     ''' Reloads the grids through Pesquisar with True.
     ''' </summary>
-    Private Sub btn_Pesquisar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Pesquisar_Click(sender As Object, e As EventArgs) Handles btn_Pesquisar.Click
         Pesquisar(True)
     End Sub
     ''' <summary>
@@ -16,7 +16,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
     ''' loads at most one grid. A grid that already has rows is not queried again. Reopening its tab
     ''' keeps the rows as they were first loaded.
     ''' </summary>
-    Private Sub tab_Acessos_Click(sender As Object, e As EventArgs)
+    Private Sub tab_Acessos_Click(sender As Object, e As EventArgs) Handles tab_Acessos.Click
 
         'Consulta apenas as abas que não tiverem linhas no grid
 
@@ -95,7 +95,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
         End If
 
     End Sub
-    Private Sub btn_Sair_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Sair_Click(sender As Object, e As EventArgs) Handles btn_Sair.Click
         Try
 
             ' Leaving the screen is done by sending a keystroke rather than closing the form
@@ -114,7 +114,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
     ''' Grants every permission flag to the current group for every screen listed on the selected
     ''' tab, then reloads that tab.
     ''' </summary>
-    Private Sub btn_Todos_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Todos_Click(sender As Object, e As EventArgs) Handles btn_Todos.Click
 
         Try
 

@@ -1,7 +1,7 @@
 Partial Public Class frm_Usuarios_Grupo_Acessos
     Inherits System.Windows.Forms.Form
 
-    Private Sub btn_Nenhum_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Nenhum_Click(sender As Object, e As EventArgs) Handles btn_Nenhum.Click
         Try
             Dim cont As Integer = 0
             Dim SQL As String = ""

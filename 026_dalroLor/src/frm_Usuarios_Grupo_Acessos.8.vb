@@ -6,7 +6,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
     ''' Grants access to every screen listed on the selected module tab for the group whose code is
     ''' shown in frm_Usuarios_Grupo.lbl_Cod, then reloads the lists.
     ''' </summary>
-    Private Sub btn_Acesso_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Acesso_Click(sender As Object, e As EventArgs) Handles btn_Acesso.Click
         Try
             Dim Cont As Integer = 0
             Dim Sql As String = ""

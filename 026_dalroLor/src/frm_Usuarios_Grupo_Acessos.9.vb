@@ -9,7 +9,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
     ''' other permission column untouched. Being an UPDATE, it only changes permission rows that
     ''' already exist for the group and form.
     ''' </summary>
-    Private Sub btn_Visualizar_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btn_Visualizar_Click(sender As System.Object, e As System.EventArgs) Handles btn_Visualizar.Click
         Try
 
             ' Query accumulates across the loop and starts empty, so only the selected tab's

@@ -17,7 +17,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
     ''' branch on screen. It only updates permission rows that already exist; no row is inserted, so
     ''' a form without a matching row stays as it is.
     ''' </summary>
-    Private Sub btn_Incluir_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btn_Incluir_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Incluir.Click
         Try
             Dim contador As Integer = 0
             ' Collects one UPDATE statement per grid row, each ending in a line break, so the

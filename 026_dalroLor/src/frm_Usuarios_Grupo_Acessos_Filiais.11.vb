@@ -18,7 +18,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
     ''' shown on frm_Usuarios_Grupo and the company and branch typed on this form. It then reloads
     ''' the permission list.
     ''' </summary>
-    Private Sub btn_Alterar_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btn_Alterar_Click(sender As System.Object, e As System.EventArgs) Handles btn_Alterar.Click
         Try
 
             Dim Grid As Integer = 0

@@ -1,7 +1,7 @@
 Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
     Inherits System.Windows.Forms.Form
 
-    Private Sub btn_Excluir_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Excluir_Click(sender As Object, e As EventArgs) Handles btn_Excluir.Click
         Try
             Dim I As Integer = 0
             Dim SSQL As String = ""
@@ -166,15 +166,15 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
         End Try
     End Sub
 
-    Private Sub txt_CME_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_CME_GotFocus(sender As Object, e As System.EventArgs) Handles txt_CME.GotFocus
         Call ComFocus(Me, txt_CME, "Código da Natureza.", 0)
     End Sub
 
-    Private Sub txt_CME_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_CME_LostFocus(sender As Object, e As System.EventArgs) Handles txt_CME.LostFocus
         Call SemFocus(Me, txt_CME, 1)
     End Sub
 
-    Private Sub txt_CME_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_CME_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txt_CME.KeyDown
         Try
             ' The key held in Cd_Campo_Pesq opens the same search as btn_CME_Click. The
             ' KeyEventArgs is passed on as its EventArgs.
@@ -187,7 +187,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
         End Try
     End Sub
 
-    Private Sub txt_CME_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_CME_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_CME.KeyPress
         ' The typed character is replaced by whatever Numeros returns for its character code. That
         ' is how typing in this field is limited to digits.
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))

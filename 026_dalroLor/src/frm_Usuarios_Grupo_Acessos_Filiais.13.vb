@@ -4,7 +4,7 @@ Imports System.ComponentModel
 Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
     Inherits System.Windows.Forms.Form
 
-    Private Sub txt_CME_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_CME_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_CME.Validating
         Try
             If txt_CME.Text = "" Then
                 Provider_Erro(frm_Principal.ErrorProvider, txt_CME, "Código da Natureza é Obrigatório.", ErrorIconAlignment.MiddleLeft)
@@ -72,7 +72,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
         End Try
     End Sub
 
-    Private Sub dgv_Natureza_Estoque_CellContentClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub dgv_Natureza_Estoque_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgv_Natureza_Estoque.CellContentClick
         Try
             If dgv_Natureza_Estoque.Columns(e.ColumnIndex).Name = "BTN_EXCLUIR_NATUREZA_ESTOQUE" Then
                 If MsgBox("Confirma Remover Natureza " & dgv_Natureza_Estoque.CurrentRow.Cells(0).Value & " ?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = vbNo Then
@@ -91,7 +91,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub dgv_Acessos_Faturamento_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgv_Acessos_Faturamento_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Faturamento.EditingControlShowing
         'Tratar Grid para Aceitar somente Números
         Select Case DirectCast(sender, DataGridView).CurrentCell.ColumnIndex
             Case 9
@@ -100,7 +100,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
         End Select
     End Sub
 
-    Private Sub dgv_Acessos_Administracao_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgv_Acessos_Administracao_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Administracao.EditingControlShowing
         'Tratar Grid para Aceitar somente Números
         Select Case DirectCast(sender, DataGridView).CurrentCell.ColumnIndex
             Case 9
@@ -108,7 +108,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
             Case Else
         End Select
     End Sub
-    Private Sub dgv_Acessos_Agricola_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgv_Acessos_Agricola_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Agricola.EditingControlShowing
         'Tratar Grid para Aceitar somente Números
         Select Case DirectCast(sender, DataGridView).CurrentCell.ColumnIndex
             Case 9
@@ -116,7 +116,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
             Case Else
         End Select
     End Sub
-    Private Sub dgv_Acessos_Compras_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgv_Acessos_Compras_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Compras.EditingControlShowing
         'Tratar Grid para Aceitar somente Números
         Select Case DirectCast(sender, DataGridView).CurrentCell.ColumnIndex
             Case 9
@@ -124,7 +124,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
             Case Else
         End Select
     End Sub
-    Private Sub dgv_Acessos_Contabilidade_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgv_Acessos_Contabilidade_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Contabilidade.EditingControlShowing
         'Tratar Grid para Aceitar somente Números
         Select Case DirectCast(sender, DataGridView).CurrentCell.ColumnIndex
             Case 9
@@ -132,7 +132,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
             Case Else
         End Select
     End Sub
-    Private Sub dgv_Acessos_CTE_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgv_Acessos_CTE_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_CTE.EditingControlShowing
         'Tratar Grid para Aceitar somente Números
         Select Case DirectCast(sender, DataGridView).CurrentCell.ColumnIndex
             Case 9
@@ -140,7 +140,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
             Case Else
         End Select
     End Sub
-    Private Sub dgv_Acessos_Estoque_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgv_Acessos_Estoque_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Estoque.EditingControlShowing
         'Tratar Grid para Aceitar somente Números
         Select Case DirectCast(sender, DataGridView).CurrentCell.ColumnIndex
             Case 9
@@ -148,7 +148,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
             Case Else
         End Select
     End Sub
-    Private Sub dgv_Acessos_Exportacao_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgv_Acessos_Exportacao_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Exportacao.EditingControlShowing
         'Tratar Grid para Aceitar somente Números
         Select Case DirectCast(sender, DataGridView).CurrentCell.ColumnIndex
             Case 9
@@ -156,7 +156,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
             Case Else
         End Select
     End Sub
-    Private Sub dgv_Acessos_Financeiro_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgv_Acessos_Financeiro_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Financeiro.EditingControlShowing
         'Tratar Grid para Aceitar somente Números
         Select Case DirectCast(sender, DataGridView).CurrentCell.ColumnIndex
             Case 9
@@ -164,7 +164,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
             Case Else
         End Select
     End Sub
-    Private Sub dgv_Acessos_Gerenciador_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgv_Acessos_Gerenciador_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Gerenciador.EditingControlShowing
         'Tratar Grid para Aceitar somente Números
         Select Case DirectCast(sender, DataGridView).CurrentCell.ColumnIndex
             Case 9
@@ -172,7 +172,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
             Case Else
         End Select
     End Sub
-    Private Sub dgv_Acessos_NFE_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs)
+    Private Sub dgv_Acessos_NFE_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_NFE.EditingControlShowing
         'Tratar Grid para Aceitar somente Números
         Select Case DirectCast(sender, DataGridView).CurrentCell.ColumnIndex
             Case 9
@@ -180,18 +180,18 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
             Case Else
         End Select
     End Sub
-    Private Sub txt_Empresa_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Empresa_GotFocus(sender As Object, e As EventArgs) Handles txt_Empresa.GotFocus
         ComFocus(Me, txt_Empresa, "Código da Empresa.", 1)
     End Sub
 
-    Private Sub txt_Empresa_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Empresa_LostFocus(sender As Object, e As EventArgs) Handles txt_Empresa.LostFocus
         SemFocus(Me, txt_Empresa, 1)
     End Sub
 
-    Private Sub txt_Empresa_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Empresa_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Empresa.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
-    Private Sub txt_Empresa_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Empresa_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Empresa.KeyDown
         Try
             If e.KeyCode = Cd_Campo_Pesq Then
 
@@ -204,7 +204,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
         End Try
     End Sub
 
-    Private Sub txt_Empresa_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_Empresa_Validating(sender As Object, e As CancelEventArgs) Handles txt_Empresa.Validating
         Try
             If txt_Empresa.Text = "" Then
                 Provider_Erro(frm_Principal.ErrorProvider, txt_Empresa, "Código da Empresa é Obrigatório.", ErrorIconAlignment.MiddleLeft)
@@ -255,18 +255,18 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
         End Try
     End Sub
 
-    Private Sub txt_Filial_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Filial_GotFocus(sender As Object, e As EventArgs) Handles txt_Filial.GotFocus
         ComFocus(Me, txt_Filial, "Código da Filial.", 1)
     End Sub
 
-    Private Sub txt_Filial_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_Filial_LostFocus(sender As Object, e As EventArgs) Handles txt_Filial.LostFocus
         SemFocus(Me, txt_Filial, 1)
     End Sub
 
-    Private Sub txt_Filial_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_Filial_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Filial.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
-    Private Sub txt_Filial_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Filial_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Filial.KeyDown
         Try
             If e.KeyCode = Cd_Campo_Pesq Then
 
@@ -279,7 +279,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
         End Try
     End Sub
 
-    Private Sub txt_Filial_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_Filial_Validating(sender As Object, e As CancelEventArgs) Handles txt_Filial.Validating
         Try
             If txt_Filial.Text = "" Then
                 Provider_Erro(frm_Principal.ErrorProvider, txt_Filial, "Código da Filial é Obrigatório.", ErrorIconAlignment.MiddleLeft)
@@ -332,7 +332,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
         End Try
     End Sub
 
-    Private Sub btn_Grava_Filial_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Grava_Filial_Click(sender As Object, e As EventArgs) Handles btn_Grava_Filial.Click
         Try
             If IsNumeric(txt_Filial.Text) Then
                 If Busca_Count("TBL_USUARIOS_GRUPO_ACESSOS_FILIAIS", "CD_FILIAL = " & txt_Filial.Text & " AND CD_GRUPO = " & frm_Usuarios_Grupo.lbl_Cod.Text) > 0 Then
@@ -353,7 +353,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
         End Try
     End Sub
 
-    Private Sub dgv_Filial_CellContentClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub dgv_Filial_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgv_Filial.CellContentClick
         Try
             If dgv_Filial.Columns(e.ColumnIndex).Name = "BTN_EXCLUIR_FILIAL" Then
                 If MsgBox("Confirma Remover Acesso a Filial " & dgv_Filial.CurrentRow.Cells(0).Value & " ?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = vbNo Then
@@ -373,7 +373,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
         End Try
     End Sub
 
-    Private Sub btn_Grava_Empresa_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Grava_Empresa_Click(sender As Object, e As EventArgs) Handles btn_Grava_Empresa.Click
         Try
             If IsNumeric(txt_Empresa.Text) Then
                 If Busca_Count("TBL_USUARIOS_GRUPO_ACESSOS_EMPRESAS", "CD_EMPRESA = " & txt_Empresa.Text & " AND CD_GRUPO = " & frm_Usuarios_Grupo.lbl_Cod.Text) > 0 Then

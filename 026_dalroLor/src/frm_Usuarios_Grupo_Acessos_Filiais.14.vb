@@ -13,7 +13,7 @@ Imports Newtonsoft.Json
 Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
     Inherits System.Windows.Forms.Form
 
-    Private Sub dgv_Empresas_CellContentClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub dgv_Empresas_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgv_Empresas.CellContentClick
         Try
 
             If dgv_Empresas.Columns(e.ColumnIndex).Name = "BTN_EXCLUIR_EMPRESA" Then
@@ -39,14 +39,14 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub txt_Conta_Corrente_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Conta_Corrente_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Conta_Corrente.GotFocus
 
         Call ComFocus(Me, txt_Conta_Corrente, "Código da Conta Corrente.", 0)
     End Sub
-    Private Sub txt_Conta_Corrente_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Conta_Corrente_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Conta_Corrente.LostFocus
         Call SemFocus(Me, txt_Conta_Corrente, 1)
     End Sub
-    Private Sub txt_Conta_Corrente_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Conta_Corrente_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_Conta_Corrente.KeyDown
         Try
 
             If e.KeyCode = Cd_Campo_Pesq Then btn_Conta_Corrente_Click(sender, e)
@@ -55,10 +55,10 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub txt_Conta_Corrente_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Conta_Corrente_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Conta_Corrente.KeyPress
         e.KeyChar = ChrW(Numeros(AscW(e.KeyChar)))
     End Sub
-    Private Sub txt_Conta_Corrente_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Conta_Corrente_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Conta_Corrente.Validating
         Try
 
             Dim Rst As ADODB.Recordset
@@ -126,7 +126,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub btn_Adiciona_Conta_Corrente_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btn_Adiciona_Conta_Corrente_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Adiciona_Conta_Corrente.Click
         Try
 
             Dim Addo As ADODB.Connection
@@ -159,7 +159,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
-    Private Sub dgv_Conta_Corrente_CellContentClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub dgv_Conta_Corrente_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgv_Conta_Corrente.CellContentClick
         Try
 
             If dgv_Conta_Corrente.Columns(e.ColumnIndex).Name = "BTN_EXCLUIR_CONTA_CORRENTE" Then
@@ -187,35 +187,35 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
         End Try
     End Sub
 
-    Private Sub txt_VlMaximo_BaixaCP_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlMaximo_BaixaCP_GotFocus(sender As Object, e As EventArgs) Handles txt_VlMaximo_BaixaCP.GotFocus
         Call ComFocus(Me, txt_VlMaximo_BaixaCP, "Valor Máximo Baixa Contas a Pagar.", 0)
     End Sub
 
-    Private Sub txt_VlMaximo_BaixaCP_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_VlMaximo_BaixaCP_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_VlMaximo_BaixaCP.KeyPress
         e.KeyChar = ChrW(NumerosD(AscW(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_VlMaximo_BaixaCP_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlMaximo_BaixaCP_LostFocus(sender As Object, e As EventArgs) Handles txt_VlMaximo_BaixaCP.LostFocus
         Call SemFocus(Me, txt_VlMaximo_BaixaCP, 1)
     End Sub
 
-    Private Sub txt_VlMaximo_BaixaCP_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_VlMaximo_BaixaCP_Validating(sender As Object, e As CancelEventArgs) Handles txt_VlMaximo_BaixaCP.Validating
         Formata_Campos()
     End Sub
 
-    Private Sub txt_VlMaximo_BaixaCR_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlMaximo_BaixaCR_GotFocus(sender As Object, e As EventArgs) Handles txt_VlMaximo_BaixaCR.GotFocus
         Call ComFocus(Me, txt_VlMaximo_BaixaCR, "Valor Máximo Baixa Contas a Receber.", 0)
     End Sub
 
-    Private Sub txt_VlMaximo_BaixaCR_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub txt_VlMaximo_BaixaCR_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_VlMaximo_BaixaCR.KeyPress
         e.KeyChar = ChrW(NumerosD(AscW(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
-    Private Sub txt_VlMaximo_BaixaCR_LostFocus(sender As Object, e As EventArgs)
+    Private Sub txt_VlMaximo_BaixaCR_LostFocus(sender As Object, e As EventArgs) Handles txt_VlMaximo_BaixaCR.LostFocus
         Call SemFocus(Me, txt_VlMaximo_BaixaCR, 1)
     End Sub
 
-    Private Sub txt_VlMaximo_BaixaCR_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_VlMaximo_BaixaCR_Validating(sender As Object, e As CancelEventArgs) Handles txt_VlMaximo_BaixaCR.Validating
         Formata_Campos()
     End Sub
     Private Sub txt_PrMaximo_Desconto_GotFocus(sender As Object, e As EventArgs) Handles txt_PrMaximo_Desconto.GotFocus

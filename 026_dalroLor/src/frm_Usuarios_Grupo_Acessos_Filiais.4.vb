@@ -9,7 +9,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
 #Region "Botões"
 
 
-    Private Sub btn_Salvar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Salvar_Click(sender As Object, e As EventArgs) Handles btn_Salvar.Click
 
         Try
             Dim selectedTab = tab_Acessos.SelectedTab.Text

@@ -1,7 +1,7 @@
 Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
     Inherits System.Windows.Forms.Form
 
-    Private Sub btn_Pesquisar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Pesquisar_Click(sender As Object, e As EventArgs) Handles btn_Pesquisar.Click
         Pesquisar(True)
     End Sub
 
@@ -9,7 +9,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
     ''' Loads a tab's grid only the first time that tab is opened. A grid that is still empty is
     ''' searched again on every click, so a search that returns no rows repeats on each visit.
     ''' </summary>
-    Private Sub tab_Acessos_Click(sender As Object, e As EventArgs)
+    Private Sub tab_Acessos_Click(sender As Object, e As EventArgs) Handles tab_Acessos.Click
 
         ' Tabs are matched by their caption text, so renaming a tab's Text stops its grid from
         ' loading.
@@ -83,7 +83,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
 
     End Sub
 
-    Private Sub btn_Sair_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Sair_Click(sender As Object, e As EventArgs) Handles btn_Sair.Click
         Try
             ' Closing is done by sending the exit key, so it runs through the same path as
             ' pressing that key. The braces are SendKeys syntax for a named key.

@@ -9,7 +9,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
     ''' listed in the current tab's grid. The grant is limited to the company and branch typed in
     ''' the two permission boxes.
     ''' </summary>
-    Private Sub btn_Todos_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Todos_Click(sender As Object, e As EventArgs) Handles btn_Todos.Click
         Try
             Dim i = 0
             Dim vSQL As String = ""

@@ -12,7 +12,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
     ''' TBL_USUARIOS_GRUPO_PERMISSOES_FILIAIS are not inserted, because their UPDATE matches
     ''' nothing.
     ''' </summary>
-    Private Sub btn_Nenhum_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Nenhum_Click(sender As Object, e As EventArgs) Handles btn_Nenhum.Click
         Try
             Dim Linha As Integer = 0
             Dim Texto_SQL As String = ""

@@ -8,7 +8,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
     '----------------------------------------------------------------------------------------------------------------------------
     ' EVENTOS BOTÕES PARA TODOS OS ACESSOS NAS RESPECTIVAS FILIAIS
     '----------------------------------------------------------------------------------------------------------------------------
-    Private Sub btn_Visualizar_Click(sender As Object, e As EventArgs)
+    Private Sub btn_Visualizar_Click(sender As Object, e As EventArgs) Handles btn_Visualizar.Click
         Try
 
             ' Sql starts empty and only grows inside the chosen branch, so it never carries

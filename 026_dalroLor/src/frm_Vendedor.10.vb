@@ -7,7 +7,7 @@ Partial Public Class frm_Vendedor
 
 #Region "Procedimentos"
 
-	Private Sub txt_Letra_LostFocus(sender As Object, e As EventArgs)
+	Private Sub txt_Letra_LostFocus(sender As Object, e As EventArgs) Handles txt_Letra.LostFocus
 		Try
 			SemFocus(Me, txt_Letra, 1)
 		Catch ex As Exception

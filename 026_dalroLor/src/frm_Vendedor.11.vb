@@ -162,7 +162,7 @@ Partial Public Class frm_Vendedor
 #End Region
 
 #Region "txt_Endereco"
-    Private Sub txt_Endereco_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txt_Endereco_TextChanged(sender As Object, e As EventArgs) Handles txt_Endereco.TextChanged
         Me.ValidarBotaoBuscarCep()
     End Sub
 #End Region

@@ -8,7 +8,7 @@ Partial Public Class frm_Vendedor
    ''' e.Cancel is never set, so focus can still leave the field with a bad value, and only the
    ''' error icon marks it.
    ''' </summary>
-   Private Sub txt_NrCNPJ_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+   Private Sub txt_NrCNPJ_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_NrCNPJ.Validating
       Try
          If Trim(Me.txt_NrCNPJ.Text) = "" Then
             Call Provider_Erro(frm_Principal.ErrorProvider, txt_NrCNPJ, "Número do CNPJ / CPF é Obrigatório.", ErrorIconAlignment.MiddleLeft)
@@ -66,7 +66,7 @@ Partial Public Class frm_Vendedor
       End Try
    End Sub
 
-   Private Sub txt_Entidade_GotFocus(sender As Object, e As System.EventArgs)
+   Private Sub txt_Entidade_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Entidade.GotFocus
       Try
          Call ComFocus(Me, Me.txt_Entidade, "Razão Social do Vendedor.", 0)
       Catch ex As Exception
@@ -74,11 +74,11 @@ Partial Public Class frm_Vendedor
       End Try
    End Sub
 
-   Private Sub txt_Entidade_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+   Private Sub txt_Entidade_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Entidade.KeyPress
       e.KeyChar = CChar(Letras(e.KeyChar, False))
    End Sub
 
-   Private Sub txt_Entidade_LostFocus(sender As Object, e As System.EventArgs)
+   Private Sub txt_Entidade_LostFocus(sender As Object, e As System.EventArgs) Handles txt_Entidade.LostFocus
       Try
          Call SemFocus(Me, Me.txt_Entidade, 1)
       Catch ex As Exception
@@ -90,7 +90,7 @@ Partial Public Class frm_Vendedor
    ''' The company name is required. When it is filled in, it also becomes the trade name if the
    ''' trade name is still empty.
    ''' </summary>
-   Private Sub txt_Entidade_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+   Private Sub txt_Entidade_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Entidade.Validating
       Try
          If (Trim(Me.txt_Entidade.Text) = "") Then
             Call Provider_Erro(frm_Principal.ErrorProvider, txt_Entidade, "Nome do Vendedor é Obrigatório.", ErrorIconAlignment.MiddleLeft)
@@ -104,7 +104,7 @@ Partial Public Class frm_Vendedor
       End Try
    End Sub
 
-   Private Sub txt_Fantasia_GotFocus(sender As Object, e As System.EventArgs)
+   Private Sub txt_Fantasia_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Fantasia.GotFocus
       Try
          Call ComFocus(Me, Me.txt_Fantasia, "Nome Fantasia do Vendedor.", 0)
       Catch ex As Exception
@@ -112,11 +112,11 @@ Partial Public Class frm_Vendedor
       End Try
    End Sub
 
-   Private Sub txt_Fantasia_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+   Private Sub txt_Fantasia_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Fantasia.KeyPress
       e.KeyChar = CChar(Letras(e.KeyChar, False))
    End Sub
 
-   Private Sub txt_Fantasia_LostFocus(sender As Object, e As System.EventArgs)
+   Private Sub txt_Fantasia_LostFocus(sender As Object, e As System.EventArgs) Handles txt_Fantasia.LostFocus
       Try
          Call SemFocus(Me, Me.txt_Fantasia, 1)
       Catch ex As Exception
@@ -124,7 +124,7 @@ Partial Public Class frm_Vendedor
       End Try
    End Sub
 
-   Private Sub txt_CEP_GotFocus(sender As Object, e As System.EventArgs)
+   Private Sub txt_CEP_GotFocus(sender As Object, e As System.EventArgs) Handles txt_CEP.GotFocus
       Try
          Call ComFocus(Me, Me.txt_CEP, "Número do CEP.", 1)
       Catch ex As Exception
@@ -132,13 +132,13 @@ Partial Public Class frm_Vendedor
       End Try
    End Sub
 
-   Private Sub txt_CEP_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+   Private Sub txt_CEP_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_CEP.KeyPress
       ' Convert.ToChar throws when Numeros returns a value outside 0 to 65535. There is no Try
       ' here, so such an exception does not reach Trata_Erros.
       e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
    End Sub
 
-   Private Sub txt_CEP_LostFocus(sender As Object, e As System.EventArgs)
+   Private Sub txt_CEP_LostFocus(sender As Object, e As System.EventArgs) Handles txt_CEP.LostFocus
       Try
          Call SemFocus(Me, Me.txt_CEP, 1)
       Catch ex As Exception
@@ -150,7 +150,7 @@ Partial Public Class frm_Vendedor
    ''' Checks the CEP and, when it has 8 digits, fills city, district, street and Ds_UF through
    ''' Funcoes.Get_CEP.
    ''' </summary>
-   Private Sub txt_CEP_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+   Private Sub txt_CEP_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_CEP.Validating
       Try
          ' The hyphen is removed before the blank test, so a field holding only "-" counts as
          ' empty.
@@ -214,7 +214,7 @@ Partial Public Class frm_Vendedor
       End Try
    End Sub
 
-   Private Sub txt_Endereco_GotFocus(sender As Object, e As System.EventArgs)
+   Private Sub txt_Endereco_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Endereco.GotFocus
       Try
          Call ComFocus(Me, Me.txt_Endereco, "Endereço do Vendedor.", 0)
       Catch ex As Exception
@@ -222,11 +222,11 @@ Partial Public Class frm_Vendedor
       End Try
    End Sub
 
-   Private Sub txt_Endereco_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+   Private Sub txt_Endereco_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Endereco.KeyPress
       e.KeyChar = CChar(Letras(e.KeyChar, False))
    End Sub
 
-   Private Sub txt_Endereco_LostFocus(sender As Object, e As System.EventArgs)
+   Private Sub txt_Endereco_LostFocus(sender As Object, e As System.EventArgs) Handles txt_Endereco.LostFocus
       Try
          Call SemFocus(Me, Me.txt_Endereco, 1)
       Catch ex As Exception
@@ -234,7 +234,7 @@ Partial Public Class frm_Vendedor
       End Try
    End Sub
 
-   Private Sub txt_Numero_GotFocus(sender As Object, e As System.EventArgs)
+   Private Sub txt_Numero_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Numero.GotFocus
       Try
          Call ComFocus(Me, Me.txt_Numero, "Número do Endereço do Vendedor.", 0)
       Catch ex As Exception
@@ -242,12 +242,12 @@ Partial Public Class frm_Vendedor
       End Try
    End Sub
 
-   Private Sub txt_Numero_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+   Private Sub txt_Numero_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Numero.KeyPress
       ' The address number goes through the digit filter, while the PO box uses the letter filter.
       e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
    End Sub
 
-   Private Sub txt_Numero_LostFocus(sender As Object, e As System.EventArgs)
+   Private Sub txt_Numero_LostFocus(sender As Object, e As System.EventArgs) Handles txt_Numero.LostFocus
       Try
          Call SemFocus(Me, Me.txt_Numero, 1)
       Catch ex As Exception
@@ -255,7 +255,7 @@ Partial Public Class frm_Vendedor
       End Try
    End Sub
 
-   Private Sub txt_CxPostal_GotFocus(sender As Object, e As System.EventArgs)
+   Private Sub txt_CxPostal_GotFocus(sender As Object, e As System.EventArgs) Handles txt_CxPostal.GotFocus
       Try
          Call ComFocus(Me, Me.txt_CxPostal, "Número da Caixa Postal.", 0)
       Catch ex As Exception
@@ -263,11 +263,11 @@ Partial Public Class frm_Vendedor
       End Try
    End Sub
 
-   Private Sub txt_CxPostal_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+   Private Sub txt_CxPostal_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_CxPostal.KeyPress
       e.KeyChar = CChar(Letras(e.KeyChar, False))
    End Sub
 
-   Private Sub txt_CxPostal_LostFocus(sender As Object, e As System.EventArgs)
+   Private Sub txt_CxPostal_LostFocus(sender As Object, e As System.EventArgs) Handles txt_CxPostal.LostFocus
       Try
          Call SemFocus(Me, Me.txt_CxPostal, 1)
       Catch ex As Exception
@@ -275,7 +275,7 @@ Partial Public Class frm_Vendedor
       End Try
    End Sub
 
-   Private Sub txt_Complemento_GotFocus(sender As Object, e As System.EventArgs)
+   Private Sub txt_Complemento_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Complemento.GotFocus
       Try
          Call ComFocus(Me, Me.txt_Complemento, "Complemento do Endereço.", 0)
       Catch ex As Exception
@@ -283,11 +283,11 @@ Partial Public Class frm_Vendedor
       End Try
    End Sub
 
-   Private Sub txt_Complemento_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+   Private Sub txt_Complemento_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Complemento.KeyPress
       e.KeyChar = CChar(Letras(e.KeyChar, False))
    End Sub
 
-   Private Sub txt_Complemento_LostFocus(sender As Object, e As System.EventArgs)
+   Private Sub txt_Complemento_LostFocus(sender As Object, e As System.EventArgs) Handles txt_Complemento.LostFocus
       Try
          Call SemFocus(Me, Me.txt_Complemento, 1)
       Catch ex As Exception
@@ -295,7 +295,7 @@ Partial Public Class frm_Vendedor
       End Try
    End Sub
 
-   Private Sub txt_Bairro_GotFocus(sender As Object, e As System.EventArgs)
+   Private Sub txt_Bairro_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Bairro.GotFocus
       Try
          Call ComFocus(Me, Me.txt_Bairro, "Descrição do Bairro.", 0)
       Catch ex As Exception
@@ -303,11 +303,11 @@ Partial Public Class frm_Vendedor
       End Try
    End Sub
 
-   Private Sub txt_Bairro_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+   Private Sub txt_Bairro_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Bairro.KeyPress
       e.KeyChar = CChar(Letras(e.KeyChar, False))
    End Sub
 
-   Private Sub txt_Bairro_LostFocus(sender As Object, e As System.EventArgs)
+   Private Sub txt_Bairro_LostFocus(sender As Object, e As System.EventArgs) Handles txt_Bairro.LostFocus
       Try
          Call SemFocus(Me, Me.txt_Bairro, 1)
       Catch ex As Exception
@@ -396,7 +396,7 @@ Partial Public Class frm_Vendedor
       End Try
    End Sub
 
-   Private Sub txt_Celular_GotFocus(sender As Object, e As System.EventArgs)
+   Private Sub txt_Celular_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Celular.GotFocus
       Try
          Call ComFocus(Me, Me.txt_Celular, "Número do Celular p/ Contato.", 0)
       Catch ex As Exception
@@ -404,11 +404,11 @@ Partial Public Class frm_Vendedor
       End Try
    End Sub
 
-   Private Sub txt_Celular_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+   Private Sub txt_Celular_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Celular.KeyPress
       e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
    End Sub
 
-   Private Sub txt_Celular_LostFocus(sender As Object, e As System.EventArgs)
+   Private Sub txt_Celular_LostFocus(sender As Object, e As System.EventArgs) Handles txt_Celular.LostFocus
       Try
          Call SemFocus(Me, Me.txt_Celular, 1)
       Catch ex As Exception
@@ -416,7 +416,7 @@ Partial Public Class frm_Vendedor
       End Try
    End Sub
 
-   Private Sub txt_Site_GotFocus(sender As Object, e As System.EventArgs)
+   Private Sub txt_Site_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Site.GotFocus
       Try
          Call ComFocus(Me, Me.txt_Site, "Endereço Eletrônico para Contato.", 0)
       Catch ex As Exception
@@ -424,7 +424,7 @@ Partial Public Class frm_Vendedor
       End Try
    End Sub
 
-   Private Sub txt_Site_LostFocus(sender As Object, e As System.EventArgs)
+   Private Sub txt_Site_LostFocus(sender As Object, e As System.EventArgs) Handles txt_Site.LostFocus
       Try
          Call SemFocus(Me, Me.txt_Site, 1)
       Catch ex As Exception
@@ -432,7 +432,7 @@ Partial Public Class frm_Vendedor
       End Try
    End Sub
 
-   Private Sub txt_Email_GotFocus(sender As Object, e As System.EventArgs)
+   Private Sub txt_Email_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Email.GotFocus
       Try
          Call ComFocus(Me, Me.txt_Email, "Endereço de Email.", 0)
       Catch ex As Exception

@@ -4,7 +4,7 @@ Imports System.Text
 Partial Public Class frm_Vendedor
     Inherits System.Windows.Forms.Form
 
-    Private Sub txt_Email_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_Email_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Email.LostFocus
         Try
 
             Call SemFocus(Me, txt_Email, 1)
@@ -461,7 +461,7 @@ Partial Public Class frm_Vendedor
 
 #Region "Fantasia"
 
-    Private Sub txt_Fantasia_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_Fantasia_Validating(sender As Object, e As CancelEventArgs) Handles txt_Fantasia.Validating
         Try
 
             ' Trim makes a field holding only spaces count as empty.
@@ -534,7 +534,7 @@ Partial Public Class frm_Vendedor
         End Try
     End Sub
 
-    Private Sub txt_Bairro_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txt_Bairro_Validating(sender As Object, e As CancelEventArgs) Handles txt_Bairro.Validating
         Try
 
             ' Like the trade name, a missing district is flagged but never blocks leaving the

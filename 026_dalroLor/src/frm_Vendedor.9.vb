@@ -363,7 +363,7 @@ Partial Public Class frm_Vendedor
 
     End Sub
 
-    Private Sub txt_Celular_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Celular_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Celular.Validating
 
         Try
 
@@ -433,7 +433,7 @@ Partial Public Class frm_Vendedor
 
     End Sub
 
-    Private Sub txt_Endereco_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txt_Endereco_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Endereco.Validating
 
         Try
 
@@ -451,7 +451,7 @@ Partial Public Class frm_Vendedor
 
     End Sub
 
-    Private Sub txt_Letra_GotFocus(sender As Object, e As System.EventArgs)
+    Private Sub txt_Letra_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Letra.GotFocus
 
         Try
 
@@ -463,7 +463,7 @@ Partial Public Class frm_Vendedor
 
     End Sub
 
-    Private Sub txt_Letra_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_Letra_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Letra.KeyPress
 
         ' Each typed character is replaced by the result of Funcoes.Letras before the box receives
         ' it.
