@@ -14,7 +14,7 @@ namespace Mivorio.Empresarial.Utilitarios
 
     public static class UtilitarioEnumerador
     {
-        /// <summary>Every value of the enumeration T, with its code and description, in declaration order.</summary>
+        /// <summary>Every value of the enumeration T, with its code and description, in the order of their values.</summary>
         public static List<ItemEnumerador> ObterTodos<T>() where T : struct
         {
             return Enum.GetValues(typeof(T)).Cast<Enum>().Select(v => new ItemEnumerador { Codigo = Convert.ToInt32(v), Descricao = v.BuscarDescricaoEnumerador() }).ToList();

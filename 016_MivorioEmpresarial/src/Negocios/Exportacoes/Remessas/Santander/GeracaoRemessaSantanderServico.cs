@@ -137,7 +137,7 @@ namespace Mivorio.Empresarial.Negocios.Exportacoes.Remessas.Santander
         private static string Digitos(object texto) => new string((Convert.ToString(texto, CultureInfo.InvariantCulture) ?? "").Where(char.IsDigit).ToArray());
         private static string Txt(object texto, int tamanho)
         {
-            var s = (Convert.ToString(texto, CultureInfo.InvariantCulture) ?? "").ToUpperInvariant();
+            var s = (Mivorio.Empresarial.Utilitarios.UtilitarioTexto.RemoverAcentos(Convert.ToString(texto, CultureInfo.InvariantCulture)) ?? "").ToUpperInvariant();
             return s.Length > tamanho ? s.Substring(0, tamanho) : s.PadRight(tamanho);
         }
         private static string Num(object numero, int tamanho)
