@@ -37,6 +37,10 @@ Partial Public Class DeclaracaoImportacaoView
                     frm_Principal.ErrorProvider.Clear()
             End Select
 
+            ' Habilita_Campo opened every field: AFRMM and the acquirer follow their combos again.
+            cmbViaTransporte_SelectedIndexChanged(Me, EventArgs.Empty)
+            cmbFormaImportacao_SelectedIndexChanged(Me, EventArgs.Empty)
+
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)

@@ -26,6 +26,8 @@ Public Class frm_Exclusao_Multipla_Itens
         {"frm_Pre_Venda_Itens", {"TBL_PDV_PRE_VENDA_ITENS", "CD_PRE_VENDA", "ed_Pedido"}},
         {"frm_Orcamentos_Servicos", {"TBL_ORCAMENTOS_SERVICOS", "CD_ORCAMENTO", "ed_Orcamento"}},
         {"frm_Orcamentos_Balcao", {"TBL_ORCAMENTOS_ITENS", "CD_ORCAMENTO", "lbl_Cod"}},
+        {"frm_Pedidos_Balcao", {"TBL_PEDIDOS_ITENS", "CD_PEDIDO", "lbl_Cod"}},
+        {"frm_NotaFiscal_Entrada_Itens", {"TBL_COMPRAS_NOTAFISCAL_ENTRADA_ITENS", "CD_ENTRADA", "ed_Entrada"}},
         {"frm_Outras_Notas_Itens", {"TBL_NOTAS_EMITIDAS_ITENS", "CD_NOTA", "ed_Nota"}},
         {"frm_Compras_Solicitacao_Itens", {"TBL_COMPRAS_SOLICITACAO_ITENS", "CD_SOLICITACAO", "ed_Solicitacao"}},
         {"frm_Compras_Solicitacao_Transferencias", {"TBL_COMPRAS_SOLICITACAO_ITENS", "CD_SOLICITACAO", "lbl_Cod"}},

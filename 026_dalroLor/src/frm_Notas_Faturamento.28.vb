@@ -18,7 +18,7 @@ Imports System.Security.Cryptography
 Partial Public Class frm_Notas_Faturamento
     Inherits System.Windows.Forms.Form
 
-    Private Async Sub btn_Requisicao_Click(sender As Object, e As EventArgs)
+    Private Async Sub btn_Requisicao_Click(sender As Object, e As EventArgs) Handles btn_NFE.Click
         Try
             ' True means the record is locked, so nothing is done.
             If Procedures.Set_Registro_Bloqueado(True, 1, TbNotaFaturamento, Me) Then

@@ -46,7 +46,7 @@ Partial Public Class frm_Notas_Faturamento
     ''' refreshes the invoice. The guards run in a fixed order, and each failed guard ends the
     ''' handler. After an Await, errors reach the local catch in Case 5, not the caller.
     ''' </summary>
-    Private Async Sub bt_Consulta_NFSe_Click(sender As Object, e As EventArgs)
+    Private Async Sub bt_Consulta_NFSe_Click(sender As Object, e As EventArgs) Handles btn_ConsultaSituacaoNFSe.Click
         Try
             If X_Serie_NFSE = False Then
                 MsgBox("Série da Nota Fiscal não é Configurada para Emissão de NFS-e", MsgBoxStyle.Exclamation, My.Application.Info.Title)

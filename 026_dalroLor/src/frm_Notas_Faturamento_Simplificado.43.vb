@@ -252,12 +252,12 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
         If e.KeyCode = Keys.Enter Then Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
         If e.Shift = True AndAlso e.KeyCode = Keys.Enter Then Me.SelectNextControl(sender, False, True, True, True)
     End Sub
-    Private Sub ed_NFE_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub ed_NFE_KeyDown(sender As Object, e As KeyEventArgs) Handles ed_NFE.KeyDown
         e.Handled = True
         If e.KeyCode = Keys.Enter Then Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
         If e.Shift = True AndAlso e.KeyCode = Keys.Enter Then Me.SelectNextControl(sender, False, True, True, True)
     End Sub
-    Private Sub ed_Status_NFE_KeyDown(sender As Object, e As KeyEventArgs) Handles ed_Status.KeyDown
+    Private Sub ed_Status_NFE_KeyDown(sender As Object, e As KeyEventArgs) Handles ed_Status_NFE.KeyDown
         e.Handled = True
         If e.KeyCode = Keys.Enter Then Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
         If e.Shift = True AndAlso e.KeyCode = Keys.Enter Then Me.SelectNextControl(sender, False, True, True, True)

@@ -5,7 +5,7 @@ Imports nMivorio.Tools
 Partial Public Class frm_Orcamentos
     Inherits System.Windows.Forms.Form
 
-    Private Sub Copiar_Registro()
+    Private Sub Copiar_Registro() Handles btn_Copiar.Click
         Try
             If Not IsNumeric(lbl_Cod.Text) Then
                 MsgBox("Nenhum Registro Carregado.", MsgBoxStyle.Exclamation, My.Application.Info.Title)

@@ -13,7 +13,7 @@ Imports Mivorio.Empresarial.Negocios.Faturamento
 Partial Public Class frm_Orcamentos
   Inherits System.Windows.Forms.Form
 
-  Private Sub Gera_Pedido()
+  Private Sub Gera_Pedido() Handles btn_Gerar_Pedido.Click
 
     Try
 

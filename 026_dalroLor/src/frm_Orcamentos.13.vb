@@ -17,7 +17,7 @@ Imports Mivorio.Empresarial.Negocios.Faturamento
 Partial Public Class frm_Orcamentos
     Inherits System.Windows.Forms.Form
 
-    Private Sub Gera_Nota_Venda()
+    Private Sub Gera_Nota_Venda() Handles btn_Nota.Click
         Dim rsNotas As ADODB.Recordset, Connection_Nota As ADODB.Recordset, oRs As ADODB.Recordset, connItem As ADODB.Recordset, rsB_Matl As ADODB.Recordset
         Dim sSql As String = "", CD_CME As String = "", DS_CME As String = "", CD_Tipo_Orc_Nt_Sp_Rmss As String = "", Nt_Vd_Tp_Reg_Nomal As Boolean = False, Ds_Estado As String = "", Ds_Cme_Item As String = "", Cd_Natureza_Item As String = ""
         Dim Ds_FormaFaturamentoNfce As FormaFaturamentoNfce, cupomFiscal As Integer, faturarProdutos As Boolean, faturarServicos As Boolean, ObsImportante As String, ObsImportante_Nota_Fiscal As String

@@ -8,7 +8,7 @@ Partial Public Class frm_Orcamentos
 
 #Region "Rotinas"
 
-    Private Sub Gera_Ordem_Producao()
+    Private Sub Gera_Ordem_Producao() Handles btn_GerarOrdemDeProducao.Click
         Try  ' Tratamento de Erros.
             If Transacao_Iniciar(Me) = False Then Exit Sub
             frm_Principal.st_Status.Text = "Aguarde... Gerando Ordem de Produção."

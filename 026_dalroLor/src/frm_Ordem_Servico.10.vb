@@ -92,7 +92,7 @@ Partial Public Class frm_Ordem_Servico
     ''' Creates a materials requisition from the loaded service order, copying header and items,
     ''' totals it and opens the configured requisition screen.
     ''' </summary>
-    Private Sub Gerar_Requisicao()
+    Private Sub Gerar_Requisicao() Handles btn_Gerar_Requisicao_Produtos.Click
         Try
             ' The code is concatenated into the SQL below; a non-numeric value means no order is
             ' loaded, and nothing is done.

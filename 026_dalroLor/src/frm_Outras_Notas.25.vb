@@ -387,7 +387,7 @@ Partial Public Class frm_Outras_Notas
         End Try
     End Sub
 
-    Private Sub btn_ReferenciarNFe_Click(sender As Object, e As EventArgs) Handles btn_ReferenciarNFe.Click
+    Private Sub btn_ReferenciarNFe_Click(sender As Object, e As EventArgs) Handles btn_ReferenciarNFe.Click, btn_Detalhamento_Referenciar_NFe.Click, ReferenciarDFeEntesGovernamentaisToolStripMenuItem.Click
         Try
             If Not IsNumeric(lbl_Cod.Text) Then Exit Sub
 

@@ -12,7 +12,7 @@ Partial Public Class frm_Pedidos_Balcao
     ''' commissions and technical information. It then regenerates the service tax bases and the
     ''' totals for the new order.
     ''' </summary>
-    Private Sub Copiar_Registro()
+    Private Sub Copiar_Registro() Handles btn_Copiar.Click
 
         Try
 

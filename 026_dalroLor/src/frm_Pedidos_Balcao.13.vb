@@ -14,7 +14,7 @@ Partial Public Class frm_Pedidos_Balcao
     ''' Turns the order on screen into a quote. Every check and the user's confirmation run before
     ''' the transaction opens, so a rejected or cancelled run writes no quote rows.
     ''' </summary>
-    Private Sub Gera_Orcamento_Dav()
+    Private Sub Gera_Orcamento_Dav() Handles btn_Orcamento.Click
         Try
 
             ' lbl_Cod.Text is concatenated straight into the SQL below, so it must be numeric

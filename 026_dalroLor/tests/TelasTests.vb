@@ -37,6 +37,9 @@ Public Class TelasTests
         Dim Falhas As New List(Of String)
         Dim Montadas As Integer = 0
         Dim Carregados As Type()
+        ' The program's My.Forms loads before the screens are listed: once Mono has failed to load a screen that
+        ' holds a WPF control, it can no longer load My.Forms, which names every screen (the other tests use it).
+        Tela_Teste.Definir_Principal(Nothing)
         Try
             Carregados = GetType(frm_Empresa_Selecao).Assembly.GetTypes()
         Catch ex As System.Reflection.ReflectionTypeLoadException
@@ -48,6 +51,8 @@ Public Class TelasTests
         Tela_Teste.Executar(Sub()
                                 ' The program's modules start before its screens (they open their data context then).
                                 Runtime.CompilerServices.RuntimeHelpers.RunClassConstructor(GetType(Funcoes).TypeHandle)
+                                ' Screens reach the main window (image list, status bar, loading circle) while built.
+                                Tela_Teste.Principal_Sem_Login()
                                 For Each Classe As Type In Tipos
                                     Try
                                         Using Tela = CType(Activator.CreateInstance(Classe), Form)
@@ -58,6 +63,7 @@ Public Class TelasTests
                                         If Not Precisa_Wpf(Causa) AndAlso Not Precisa_Banco(Causa) Then Falhas.Add(Classe.Name & ": " & Causa.GetType().Name & " " & Causa.Message)
                                     End Try
                                 Next
+                                Tela_Teste.Definir_Principal(Nothing)
                             End Sub)
 
         Assert.True(Falhas.Count = 0, Falhas.Count & " of " & Tipos.Count & " screens fail:" & vbNewLine & String.Join(vbNewLine, Falhas))

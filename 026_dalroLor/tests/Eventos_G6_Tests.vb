@@ -1,0 +1,81 @@
+Imports System.Drawing
+Imports System.Reflection
+Imports dalroLor
+
+''' <summary>
+''' Group G6 (registrations and tax tables): the entity search as a user drives it. Every other G6
+''' screen's handlers name frm_Principal (status bar, error icons), which Mono can't load, so the
+''' entity search is the one whose handlers run here: its field list, its text filter and the legend
+''' colours of the rows read from the database.
+''' </summary>
+Public Class Eventos_G6_Tests
+
+    Private Shared Sub Levantar(Controle As Control, Metodo As String, Argumento As EventArgs)
+        Controle.GetType().GetMethod(Metodo, BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, {Argumento.GetType()}, Nothing).Invoke(Controle, {Argumento})
+    End Sub
+
+    <Fact>
+    Public Sub Pesquisa_de_entidades_troca_campo_filtra_texto_e_pinta_linhas_pela_legenda()
+        Tela_Teste.Executar(
+            Sub()
+                ConexaoBd.CnBanco = New ADODB.Connection
+                ConexaoBd.CnBanco.Open(Tela_Teste.Conexao())
+                Try
+                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS h35g6_teste CASCADE")
+                    ConexaoBd.CnBanco.Execute("CREATE SCHEMA h35g6_teste")
+                    ConexaoBd.CnBanco.Execute("SET search_path TO h35g6_teste")
+                    ConexaoBd.CnBanco.Execute("CREATE TABLE SEL_ENTIDADES (CD_ENTIDADE INT, DS_ENTIDADE VARCHAR(60), DT_ULTIMA_VENDA TIMESTAMP, X_FATURAMENTO_BLOQUEADO_EXTENSO VARCHAR(3))")
+                    ConexaoBd.CnBanco.Execute("INSERT INTO SEL_ENTIDADES VALUES (1, 'BLOQUEADA', '2026-11-25', 'SIM'), (2, 'PARADA HA 100 DIAS', '2026-08-23', 'NÃO'), " &
+                                              "(3, 'PARADA HA 45 DIAS', '2026-10-17', 'NÃO'), (4, 'COMPROU ONTEM', '2026-11-30', 'NÃO')")
+
+                    Using Tela As New frm_PesqEntidades
+                        Dim Grade = CType(Tela.Controls.Find("dgv_Pesquisa", True)(0), DataGridView)
+                        Dim Campos = CType(Tela.Controls.Find("cmb_Campos", True)(0), ComboBox)
+                        Dim Metodo = CType(Tela.Controls.Find("cmb_Metodo", True)(0), ComboBox)
+                        Dim Texto = CType(Tela.Controls.Find("txt_Texto", True)(0), TextBox)
+                        Tela.CreateControl()
+
+                        ' Searching by salesman code takes digits only and no method; by name, letters and a method.
+                        Campos.SelectedIndex = 4
+                        Assert.False(Metodo.Enabled)
+                        Dim Tecla As New KeyPressEventArgs("A"c)
+                        Levantar(Texto, "OnKeyPress", Tecla)
+                        Assert.Equal(ChrW(0), Tecla.KeyChar)
+                        Campos.SelectedIndex = 1
+                        Assert.True(Metodo.Enabled)
+
+                        ' The rows as the search brings them, on the search date of 01/12/2026.
+                        Dim Linhas As New DataTable
+                        Dim Rs As ADODB.Recordset = ConexaoBd.CnBanco.Execute("SELECT CD_ENTIDADE, DS_ENTIDADE, DT_ULTIMA_VENDA, X_FATURAMENTO_BLOQUEADO_EXTENSO FROM SEL_ENTIDADES ORDER BY CD_ENTIDADE")
+                        For i As Integer = 0 To Rs.Fields.Count - 1
+                            Linhas.Columns.Add(Rs.Fields(i).Name.ToUpperInvariant())
+                        Next
+                        Do While Not Rs.EOF
+                            Linhas.Rows.Add(Enumerable.Range(0, Rs.Fields.Count).Select(Function(i) Rs.Fields(i).Value).ToArray())
+                            Rs.MoveNext()
+                        Loop
+                        Rs.Close()
+                        GetType(frm_PesqEntidades).GetField("Dt_Atual", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(Tela, New Date(2026, 12, 1).ToString())
+                        Grade.DataSource = Linhas
+                        Assert.Equal(4, Grade.Rows.Cast(Of DataGridViewRow)().Count(Function(r) Not r.IsNewRow))
+
+                        Dim Coluna As Integer = Grade.Columns("DS_ENTIDADE").Index
+                        Dim Cores As New List(Of Color)
+                        For Linha As Integer = 0 To 3
+                            Dim Estilo As New DataGridViewCellStyle
+                            Levantar(Grade, "OnCellFormatting", New DataGridViewCellFormattingEventArgs(Coluna, Linha, Grade.Rows(Linha).Cells(Coluna).Value, GetType(String), Estilo))
+                            Cores.Add(Estilo.ForeColor)
+                        Next
+                        Assert.Equal({CType(Tela.Controls.Find("lab_Bloqueado", True)(0), Label).ForeColor,
+                                      CType(Tela.Controls.Find("lab_Sem_Mov90", True)(0), Label).ForeColor,
+                                      CType(Tela.Controls.Find("lab_Sem_Mov30", True)(0), Label).ForeColor,
+                                      Color.Empty}, Cores.ToArray())
+                    End Using
+                Finally
+                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS h35g6_teste CASCADE")
+                    ConexaoBd.CnBanco.Close()
+                End Try
+            End Sub)
+    End Sub
+
+End Class
