@@ -11,14 +11,6 @@ Imports dalroLor
 ''' </summary>
 Public Class Eventos_G1_Tests
 
-    Private Shared Sub Levantar(Controle As Control, Metodo As String, Argumento As EventArgs)
-        Controle.GetType().GetMethod(Metodo, BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, {Argumento.GetType()}, Nothing).Invoke(Controle, {Argumento})
-    End Sub
-
-    Private Shared Function Achar(Of T As Control)(Tela As Form, Nome As String) As T
-        Return CType(Tela.Controls.Find(Nome, True)(0), T)
-    End Function
-
     <Fact>
     Public Sub Notas_dinamicas_filtram_status_pintam_notas_do_banco_e_mostram_a_falha()
         Dim Mensagens = Tela_Teste.Executar(

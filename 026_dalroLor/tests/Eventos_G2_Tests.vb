@@ -10,14 +10,6 @@ Imports dalroLor
 ''' </summary>
 Public Class Eventos_G2_Tests
 
-    Private Shared Sub Levantar(Controle As Control, Metodo As String, Argumento As EventArgs)
-        Controle.GetType().GetMethod(Metodo, BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, {Argumento.GetType()}, Nothing).Invoke(Controle, {Argumento})
-    End Sub
-
-    Private Shared Function Achar(Of T As Control)(Tela As Form, Nome As String) As T
-        Return CType(Tela.Controls.Find(Nome, True)(0), T)
-    End Function
-
     Private Shared Function Referencias(Nota As Integer) As List(Of String)
         Dim Chaves As New List(Of String)
         Dim Rs As ADODB.Recordset = ConexaoBd.CnBanco.Execute("SELECT NR_DOCUMENTO, NR_CHAVE_NFE FROM dbo.TBL_NOTAS_EMITIDAS_NFE_REFERENCIADA WHERE CD_NOTA = " & Nota & " ORDER BY NR_DOCUMENTO")

@@ -3,18 +3,14 @@ Imports System.Reflection
 Imports dalroLor
 
 ''' <summary>
-''' Group G3 (imports and purchasing): the import declaration screen as a user fills it. frm_Principal
-''' can't be built under Mono (it needs WPF), so its default instance is a bare one with the status bar
-''' and the ErrorProvider the handlers use. Novo opens a blank declaration, the supplier and carrier
+''' Group G3 (imports and purchasing): the import declaration screen as a user fills it. The main
+''' window stands without its WPF login (Tela_Teste.Principal_Sem_Login), whose ErrorProvider the
+''' handlers mark. Novo opens a blank declaration, the supplier and carrier
 ''' fields are looked up in the database, code fields take digits only, the transport way and import
 ''' form open the AFRMM and acquirer fields, and values are checked. Salvar/Pesquisar can't run here:
 ''' the view model's insert reads SQL Server's SCOPE_IDENTITY, and the search is a modal screen.
 ''' </summary>
 Public Class Eventos_G3_Tests
-
-    Private Shared Sub Levantar(Controle As Control, Metodo As String, Argumento As EventArgs)
-        Controle.GetType().GetMethod(Metodo, BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, {Argumento.GetType()}, Nothing).Invoke(Controle, {Argumento})
-    End Sub
 
     ''' <summary>Enters the field, types the text and leaves it (its Validating); gives whether focus was held.</summary>
     Private Shared Function Sair_Do_Campo(Campo As TextBox, Texto As String) As Boolean
@@ -39,7 +35,7 @@ Public Class Eventos_G3_Tests
                     ConexaoBd.CnBanco.Execute("CREATE TABLE dbo.TBL_ENTIDADES (CD_ENTIDADE INT, DS_ENTIDADE VARCHAR(60), X_FORNECEDOR INT, X_TRANSPORTADOR INT)")
                     ConexaoBd.CnBanco.Execute("INSERT INTO dbo.TBL_ENTIDADES VALUES (5, 'FORNECEDOR CINCO', 1, 0), (6, 'TRANSPORTADORA SEIS', 0, 1)")
 
-                    Dim Erros = Tela_Teste.Principal_Reduzido()
+                    Dim Erros = Tela_Teste.Principal_Sem_Login()
                     Using Tela As New DeclaracaoImportacaoView
                         Tela.CreateControl()
                         Dim Campo = Function(Nome As String) Tela.Controls.Find(Nome, True)(0)

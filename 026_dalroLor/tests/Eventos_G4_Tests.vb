@@ -10,14 +10,6 @@ Imports dalroLor
 ''' </summary>
 Public Class Eventos_G4_Tests
 
-    Private Shared Sub Levantar(Controle As Control, Metodo As String, Argumento As EventArgs)
-        Controle.GetType().GetMethod(Metodo, BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, {Argumento.GetType()}, Nothing).Invoke(Controle, {Argumento})
-    End Sub
-
-    Private Shared Function Achar(Of T As Control)(Tela As Form, Nome As String) As T
-        Return CType(Tela.Controls.Find(Nome, True)(0), T)
-    End Function
-
     Private Shared Function Menu(Tela As Form, Nome As String) As ToolStripItem
         Return CType(Tela.GetType().GetProperty(Nome, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Tela), ToolStripItem)
     End Function

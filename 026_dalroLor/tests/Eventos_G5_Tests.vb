@@ -13,18 +13,10 @@ Imports dalroLor
 ''' </summary>
 Public Class Eventos_G5_Tests
 
-    Private Shared Sub Levantar(Controle As Control, Metodo As String, Argumento As EventArgs)
-        Controle.GetType().GetMethod(Metodo, BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, {Argumento.GetType()}, Nothing).Invoke(Controle, {Argumento})
-    End Sub
-
     Private Shared Function Tecla(Campo As Control, Caractere As Char) As Char
         Dim Args As New KeyPressEventArgs(Caractere)
         Levantar(Campo, "OnKeyPress", Args)
         Return Args.KeyChar
-    End Function
-
-    Private Shared Function Achar(Tela As Form, Nome As String) As Control
-        Return Tela.Controls.Find(Nome, True)(0)
     End Function
 
     ''' <summary>The control's own visibility (Visible also needs the window shown, whose Load Mono can't run).</summary>
@@ -40,21 +32,21 @@ Public Class Eventos_G5_Tests
                     Tela.CreateControl()
                     ' Look-up codes and number ranges take digits only; values and percentages also a comma.
                     For Each Nome In {"txt_Filial", "txt_Entidade", "txt_Grupo", "txt_FrPagto", "txtVendedor", "txtVendedorPrincipal", "txt_NrDocumento_Inicial", "txt_Nosso_Numero_Final", "txt_NrDias_Tolerancia"}
-                        Assert.Equal(ChrW(0), Tecla(Achar(Tela, Nome), "A"c))
-                        Assert.Equal("7"c, Tecla(Achar(Tela, Nome), "7"c))
+                        Assert.Equal(ChrW(0), Tecla(Achar(Of Control)(Tela, Nome), "A"c))
+                        Assert.Equal("7"c, Tecla(Achar(Of Control)(Tela, Nome), "7"c))
                     Next
                     For Each Nome In {"txt_VlInicial", "txt_VlFinal", "txt_PrJuros_Mensal", "txt_PrMulta_Mensal"}
-                        Achar(Tela, Nome).Text = "12"
-                        Assert.Equal(ChrW(0), Tecla(Achar(Tela, Nome), "A"c))
-                        Assert.Equal(","c, Tecla(Achar(Tela, Nome), ","c))
+                        Achar(Of Control)(Tela, Nome).Text = "12"
+                        Assert.Equal(ChrW(0), Tecla(Achar(Of Control)(Tela, Nome), "A"c))
+                        Assert.Equal(","c, Tecla(Achar(Of Control)(Tela, Nome), ","c))
                         ' One decimal comma only.
-                        Achar(Tela, Nome).Text = "12,5"
-                        Assert.Equal(ChrW(0), Tecla(Achar(Tela, Nome), ","c))
+                        Achar(Of Control)(Tela, Nome).Text = "12,5"
+                        Assert.Equal(ChrW(0), Tecla(Achar(Of Control)(Tela, Nome), ","c))
                     Next
 
                     ' A percentage leaves the field with two decimals; a blank one is none.
                     For Each Nome In {"txt_PrJuros_Mensal", "txt_PrMulta_Mensal"}
-                        Dim Campo = Achar(Tela, Nome)
+                        Dim Campo = Achar(Of Control)(Tela, Nome)
                         Campo.Text = "2"
                         Levantar(Campo, "OnValidating", New CancelEventArgs)
                         Assert.Equal(Format(2.0, "Standard"), Campo.Text)
@@ -72,25 +64,25 @@ Public Class Eventos_G5_Tests
             Sub()
                 Using Tela As New frm_Rel_Financeiro
                     Tela.CreateControl()
-                    Dim Periodo3 = Achar(Tela, "pnlData3")
+                    Dim Periodo3 = Achar(Of Control)(Tela, "pnlData3")
                     Periodo3.Visible = False
-                    Levantar(Achar(Tela, "btnPnlData2"), "OnClick", EventArgs.Empty)
+                    Levantar(Achar(Of Control)(Tela, "btnPnlData2"), "OnClick", EventArgs.Empty)
                     Assert.True(Visivel(Periodo3))
 
                     ' Removing a period hides it and empties its dates, so the report no longer takes it.
-                    Achar(Tela, "txtDInicial3").Text = "01/01/2026"
-                    Achar(Tela, "txtDFinal3").Text = "31/01/2026"
-                    Levantar(Achar(Tela, "btnRmvPanel3"), "OnClick", EventArgs.Empty)
+                    Achar(Of Control)(Tela, "txtDInicial3").Text = "01/01/2026"
+                    Achar(Of Control)(Tela, "txtDFinal3").Text = "31/01/2026"
+                    Levantar(Achar(Of Control)(Tela, "btnRmvPanel3"), "OnClick", EventArgs.Empty)
                     Assert.False(Visivel(Periodo3))
-                    Assert.Equal("", Achar(Tela, "txtDInicial3").Text)
-                    Assert.Equal("", Achar(Tela, "txtDFinal3").Text)
+                    Assert.Equal("", Achar(Of Control)(Tela, "txtDInicial3").Text)
+                    Assert.Equal("", Achar(Of Control)(Tela, "txtDFinal3").Text)
                 End Using
 
                 Using Parcelas As New frm_Financeiro_Titulos_AReceber_Parcelas
                     Parcelas.CreateControl()
-                    Dim Calendario = CType(Achar(Parcelas, "dtp_Vencimento"), DateTimePicker)
+                    Dim Calendario = Achar(Of DateTimePicker)(Parcelas, "dtp_Vencimento")
                     Calendario.Value = New Date(2026, 3, 15)
-                    Assert.Equal(Format(New Date(2026, 3, 15), "dd/MM/yyyy"), Achar(Parcelas, "txt_DtVencimento").Text)
+                    Assert.Equal(Format(New Date(2026, 3, 15), "dd/MM/yyyy"), Achar(Of Control)(Parcelas, "txt_DtVencimento").Text)
                 End Using
             End Sub)
     End Sub

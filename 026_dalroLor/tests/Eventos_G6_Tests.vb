@@ -10,10 +10,6 @@ Imports dalroLor
 ''' </summary>
 Public Class Eventos_G6_Tests
 
-    Private Shared Sub Levantar(Controle As Control, Metodo As String, Argumento As EventArgs)
-        Controle.GetType().GetMethod(Metodo, BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, {Argumento.GetType()}, Nothing).Invoke(Controle, {Argumento})
-    End Sub
-
     <Fact>
     Public Sub Pesquisa_de_entidades_troca_campo_filtra_texto_e_pinta_linhas_pela_legenda()
         Tela_Teste.Executar(

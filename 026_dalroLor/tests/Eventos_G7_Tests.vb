@@ -10,10 +10,6 @@ Imports dalroLor
 ''' </summary>
 Public Class Eventos_G7_Tests
 
-    Private Shared Sub Levantar(Controle As Control, Metodo As String, Argumento As EventArgs)
-        Controle.GetType().GetMethod(Metodo, BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, {Argumento.GetType()}, Nothing).Invoke(Controle, {Argumento})
-    End Sub
-
     <Fact>
     Public Sub Orcamentos_pendentes_filtra_teclas_mostra_descontos_dos_itens_e_sai()
         Dim Mensagens = Tela_Teste.Executar(

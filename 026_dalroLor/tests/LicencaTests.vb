@@ -12,8 +12,8 @@ Public Class LicencaTests
         Dim Aceita As Boolean
         Dim Mostradas = Tela_Teste.Executar(
             Sub()
-                ' frm_Principal can't be built under Mono (WPF); the check writes only its status bar.
-                Tela_Teste.Principal_Reduzido()
+                ' The main window without its WPF login, whose status bar the check writes.
+                Tela_Teste.Principal_Sem_Login()
                 ConexaoBd.CnBanco = New ADODB.Connection
                 ConexaoBd.CnBanco.Open(Tela_Teste.Conexao())
                 Try

@@ -48,33 +48,30 @@ Friend Module Tela_Teste
     End Function
 
     ''' <summary>
-    ''' frm_Principal can't be built under Mono (its constructor opens the WPF login), so the program's default
-    ''' instance is a bare one holding only what the screens' handlers use: the status bar label and the ErrorProvider.
-    ''' </summary>
-    Public Function Principal_Reduzido() As ErrorProvider
-        Dim Principal = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(frm_Principal)), frm_Principal)
-        GC.SuppressFinalize(Principal)
-        Dim Erros As New ErrorProvider
-        GetType(frm_Principal).GetField("_ErrorProvider", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(Principal, Erros)
-        GetType(frm_Principal).GetField("_st_Status", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(Principal, New ToolStripStatusLabel)
-        Definir_Principal(Principal)
-        Return Erros
-    End Function
-
-    ''' <summary>
     ''' The main window as its constructor builds it before the WPF login (the Form, then the designer's controls:
-    ''' menus, status bar, image list, loading circle), made the program's default instance.
+    ''' menus, status bar, image list, ErrorProvider, loading circle), made the program's default instance. frm_Principal
+    ''' can't be built under Mono: its constructor opens the WPF login. Gives the window's ErrorProvider.
     ''' </summary>
-    Public Sub Principal_Sem_Login()
+    Public Function Principal_Sem_Login() As ErrorProvider
         Dim Principal = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(frm_Principal)), frm_Principal)
         GetType(Form).GetConstructor(Type.EmptyTypes).Invoke(Principal, Nothing)
         GetType(frm_Principal).GetMethod("InitializeComponent", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Principal, Nothing)
         Definir_Principal(Principal)
-    End Sub
+        Return CType(GetType(frm_Principal).GetProperty("ErrorProvider", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(Principal), ErrorProvider)
+    End Function
 
     Public Sub Definir_Principal(Principal As frm_Principal)
         Dim Projeto = GetType(frm_Principal).Assembly.GetType("dalroLor.My.MyProject")
         Dim Formularios = Projeto.GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Nothing)
         Formularios.GetType().GetField("m_frm_Principal", BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).SetValue(Formularios, Principal)
     End Sub
+
+    ''' <summary>Raises a control's event as Windows Forms does, through its protected On... method.</summary>
+    Public Sub Levantar(Controle As Control, Metodo As String, Argumento As EventArgs)
+        Controle.GetType().GetMethod(Metodo, BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, {Argumento.GetType()}, Nothing).Invoke(Controle, {Argumento})
+    End Sub
+
+    Public Function Achar(Of T As Control)(Tela As Form, Nome As String) As T
+        Return CType(Tela.Controls.Find(Nome, True)(0), T)
+    End Function
 End Module
