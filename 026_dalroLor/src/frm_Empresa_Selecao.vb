@@ -1808,13 +1808,6 @@ Public Class frm_Empresa_Selecao
     End Sub
 #End Region
 
-    Private Sub frm_Empresa_Selecao_Shown(sender As Object, e As EventArgs) Handles Me.Shown
-        ' frm_Logon is hidden only if it has not been disposed yet.
-        If frm_Logon.IsDisposed = False Then
-            frm_Logon.Hide()
-        End If
-    End Sub
-
     Private Sub VerificarFilialPermitida()
         Try
             frm_Principal.st_Status.Text = "Aguarde... Verificando Configurações."

@@ -102,7 +102,6 @@ Partial Class frm_Principal
                               CType(MsgBoxStyle.Question + MsgBoxStyle.YesNo, MsgBoxStyle), My.Application.Info.Title) = MsgBoxResult.Yes Then
                         ' The login and company selection screens are closed before the backup
                         ' screen is centred, so only the backup form is left active.
-                        If Not frm_Logon.IsDisposed Then frm_Logon.Close()
                         If Not frm_Empresa_Selecao.IsDisposed Then frm_Empresa_Selecao.Close()
 
                         frm_Chamou = Me.Name

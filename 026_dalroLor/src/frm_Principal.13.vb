@@ -462,8 +462,10 @@ Partial Public Class frm_Principal
 
             ControladorNotaTecnica.Ativo = False
 
-            ' The logon form is opened before Get_Codigo_Revenda runs; keep this order.
-            Centra_Pesquisa_Sem_Maximizar(frm_Logon)
+            ' The login runs before Get_Codigo_Revenda; keep this order.
+            ChamarTelaLogin()
+            Call New IntegracaoLogin().IntegrarDados(_dadosLogin)
+            Centra_Pesquisa_Sem_Maximizar(frm_Empresa_Selecao)
             Get_Codigo_Revenda()
 
             st_Status.Text = "Pronto."
