@@ -27,21 +27,43 @@ Friend Module Consulta_Parametros
 
     ''' <summary>The rows of a recordset as a table, for a grid's DataSource.</summary>
     Friend Function Tabela_Recordset(ByVal Rs As ADODB.Recordset) As DataTable
-        Dim Tabela As New DataTable
-        For i As Integer = 0 To Rs.Fields.Count - 1
-            Tabela.Columns.Add(Rs.Fields(i).Name)
-        Next
+        Dim Dados As New DataSet
+        Preencher_DataSet(Dados, Rs, "Tabela")
+        Rs.Close()
+        Return Dados.Tables("Tabela")
+    End Function
+
+    ''' <summary>
+    ''' What OleDbDataAdapter.Fill(DataSet, recordset, table) does with ADO's own COM recordset, which the ADODB
+    ''' stand-in is not (and which Mono's OleDb can't read): the rows from the current one to the end go into the
+    ''' table of that name, added when missing, each new column typed as its first value.
+    ''' </summary>
+    Friend Sub Preencher_DataSet(ByVal Dados As DataSet, ByVal Rs As ADODB.Recordset, ByVal Nome_Tabela As String)
+        Dim Tabela As DataTable = If(Dados.Tables(Nome_Tabela), Dados.Tables.Add(Nome_Tabela))
+        If Rs.State = 0 Then Exit Sub
+        Dim Linhas As New List(Of Object())
         Do While Not Rs.EOF
-            Dim Linha = Tabela.NewRow()
+            Dim Valores(Rs.Fields.Count - 1) As Object
             For i As Integer = 0 To Rs.Fields.Count - 1
-                Linha(i) = Rs.Fields(i).Value
+                Valores(i) = If(Rs.Fields(i).Value, DBNull.Value)
             Next
-            Tabela.Rows.Add(Linha)
+            Linhas.Add(Valores)
             Rs.MoveNext()
         Loop
-        Rs.Close()
-        Return Tabela
-    End Function
+        For i As Integer = 0 To Rs.Fields.Count - 1
+            If Tabela.Columns.Contains(Rs.Fields(i).Name) Then Continue For
+            Dim Coluna As Integer = i
+            Dim Valor As Object = Linhas.Select(Function(l) l(Coluna)).FirstOrDefault(Function(v) v IsNot DBNull.Value)
+            Tabela.Columns.Add(Rs.Fields(i).Name, If(Valor Is Nothing, GetType(String), Valor.GetType()))
+        Next
+        For Each Valores In Linhas
+            Dim Linha = Tabela.NewRow()
+            For i As Integer = 0 To Rs.Fields.Count - 1
+                Linha(Rs.Fields(i).Name) = Valores(i)
+            Next
+            Tabela.Rows.Add(Linha)
+        Next
+    End Sub
 
     ''' <summary>"1;3; 7" gives 1, 3 and 7: the numeric codes of a ';' list, as the filter boxes hold them.</summary>
     Friend Function Codigos_Lista(ByVal Texto As String) As List(Of Long)

@@ -575,17 +575,15 @@ Partial Public Module Funcoes
                 .ActiveConnection = ConexaoBd.CnBanco
                 ' The cursor location must be set before Abrir_RecordSet opens the recordset,
                 ' since ADO does not allow changing it on an open one. A client cursor brings the
-                ' whole result to the client for the adapter to copy.
+                ' whole result to the client to be copied.
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, String.Empty, 0, Rs_Dados, Cmd_SQL)
                 Cmd_SQL = String.Empty
 
-                Dim _adp As New OleDbDataAdapter
-
                 ' The rows land in a table named SEL_MATERIAIS, and callers read them by that
                 ' name.
-                _adp.Fill(Ds_Dados, Rs_Dados, "SEL_MATERIAIS")
+                Preencher_DataSet(Ds_Dados, Rs_Dados, "SEL_MATERIAIS")
 
                 ' State 1 is adStateOpen. ADO raises an error when Close is called on a recordset
                 ' that is already closed, hence the check.

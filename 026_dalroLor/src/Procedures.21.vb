@@ -81,8 +81,8 @@ Partial Public Module Procedures
                 Case 1 : rs.ActiveConnection = ConexaoBd.CnBanco_Log
                 Case 2 : rs.ActiveConnection = ConexaoBd.CnBanco_CRM
             End Select
-            ' The client-side cursor brings all rows to the client so OleDbDataAdapter can copy
-            ' the recordset into the DataSet.
+            ' The client-side cursor brings all rows to the client so they can be copied
+            ' into the DataSet.
             rs.CursorLocation = ADODB.CursorLocationEnum.adUseClient
             Do
                 Try
@@ -94,10 +94,9 @@ Partial Public Module Procedures
                     End If
                 End Try
             Loop
-            Dim da2 As OleDbDataAdapter = New OleDbDataAdapter()
-            ' This Fill also runs when the open failed with a non-deadlock error. The error has
+            ' This fill also runs when the open failed with a non-deadlock error. The error has
             ' already been reported by Get_DeadLock.
-            da2.Fill(dataSet, rs, tableName)
+            Preencher_DataSet(dataSet, rs, tableName)
             ' 1 is adStateOpen.
             If rs.State = 1 Then rs.Close()
             rs = Nothing

@@ -46,11 +46,9 @@ Partial Public Class frm_Contratos_Gestao_Gerar_Nota_Fiscal
 
             Comando = String.Empty
 
-            Dim DaServicos As New OleDb.OleDbDataAdapter
-
             ' The DataSet is filled from the open ADO recordset into a table named SEL_MATERIAIS,
             ' so this has to run before the recordset is closed below.
-            DaServicos.Fill(DsServicos, RsServico, "SEL_MATERIAIS")
+            Preencher_DataSet(DsServicos, RsServico, "SEL_MATERIAIS")
 
             ' State 1 means the recordset is open.
             If RsServico.State = 1 Then RsServico.Close()

@@ -95,7 +95,7 @@ Partial Public Class frm_Custos_Desdobramentos
             Case "frm_Requisicao", "frm_Requisicao_Simplificada"
                 strCodOrigemLancamento = "51"
 
-            Case "frm_Contabil_Lancamento_CTB"
+            Case "frm_Contabil_Lancamentos_CTB"
                 strCodOrigemLancamento = "99"
 
         End Select

@@ -1,3 +1,5 @@
+Imports System.Data
+Imports System.Data.Common
 Imports System.IO
 Imports System.Reflection
 Imports System.Threading
@@ -74,4 +76,151 @@ Friend Module Tela_Teste
     Public Function Achar(Of T As Control)(Tela As Form, Nome As String) As T
         Return CType(Tela.Controls.Find(Nome, True)(0), T)
     End Function
+
+    ''' <summary>
+    ''' Hands every command of an open connection through Traducao before PostgreSQL runs it: the program writes
+    ''' SQL Server's dialect (the " WITH (NOLOCK)" hint Abrir_RecordSet adds, dbo-qualified names, @@IDENTITY).
+    ''' </summary>
+    Public Sub Traduzir_Comandos(Conexao As ADODB.Connection, Traducao As Func(Of String, String))
+        Dim Db As FieldInfo = GetType(ADODB.Connection).GetField("Db", BindingFlags.Instance Or BindingFlags.NonPublic)
+        Db.SetValue(Conexao, New Conexao_Traduzida(CType(Db.GetValue(Conexao), DbConnection), Traducao))
+    End Sub
+
+    Private NotInheritable Class Conexao_Traduzida
+        Inherits DbConnection
+        Private ReadOnly Base As DbConnection
+        Private ReadOnly Traducao As Func(Of String, String)
+        Sub New(Base As DbConnection, Traducao As Func(Of String, String))
+            Me.Base = Base
+            Me.Traducao = Traducao
+        End Sub
+        Public Overrides Property ConnectionString As String
+            Get
+                Return Base.ConnectionString
+            End Get
+            Set(value As String)
+                Base.ConnectionString = value
+            End Set
+        End Property
+        Public Overrides ReadOnly Property Database As String
+            Get
+                Return Base.Database
+            End Get
+        End Property
+        Public Overrides ReadOnly Property DataSource As String
+            Get
+                Return Base.DataSource
+            End Get
+        End Property
+        Public Overrides ReadOnly Property ServerVersion As String
+            Get
+                Return Base.ServerVersion
+            End Get
+        End Property
+        Public Overrides ReadOnly Property State As ConnectionState
+            Get
+                Return Base.State
+            End Get
+        End Property
+        Public Overrides Sub ChangeDatabase(databaseName As String)
+            Base.ChangeDatabase(databaseName)
+        End Sub
+        Public Overrides Sub Close()
+            Base.Close()
+        End Sub
+        Public Overrides Sub Open()
+            Base.Open()
+        End Sub
+        Protected Overrides Function BeginDbTransaction(isolationLevel As IsolationLevel) As DbTransaction
+            Return Base.BeginTransaction(isolationLevel)
+        End Function
+        Protected Overrides Function CreateDbCommand() As DbCommand
+            Return New Comando_Traduzido(Base.CreateCommand(), Traducao)
+        End Function
+        Protected Overrides Sub Dispose(disposing As Boolean)
+            If disposing Then Base.Dispose()
+            MyBase.Dispose(disposing)
+        End Sub
+    End Class
+
+    Private NotInheritable Class Comando_Traduzido
+        Inherits DbCommand
+        Private ReadOnly Base As DbCommand
+        Private ReadOnly Traducao As Func(Of String, String)
+        Sub New(Base As DbCommand, Traducao As Func(Of String, String))
+            Me.Base = Base
+            Me.Traducao = Traducao
+        End Sub
+        Public Overrides Property CommandText As String
+            Get
+                Return Base.CommandText
+            End Get
+            Set(value As String)
+                Base.CommandText = Traducao(value)
+            End Set
+        End Property
+        Public Overrides Property CommandTimeout As Integer
+            Get
+                Return Base.CommandTimeout
+            End Get
+            Set(value As Integer)
+                Base.CommandTimeout = value
+            End Set
+        End Property
+        Public Overrides Property CommandType As CommandType
+            Get
+                Return Base.CommandType
+            End Get
+            Set(value As CommandType)
+                Base.CommandType = value
+            End Set
+        End Property
+        Public Overrides Property UpdatedRowSource As UpdateRowSource
+            Get
+                Return Base.UpdatedRowSource
+            End Get
+            Set(value As UpdateRowSource)
+                Base.UpdatedRowSource = value
+            End Set
+        End Property
+        Public Overrides Property DesignTimeVisible As Boolean
+        Protected Overrides Property DbConnection As DbConnection
+            Get
+                Return Base.Connection
+            End Get
+            Set(value As DbConnection)
+            End Set
+        End Property
+        Protected Overrides ReadOnly Property DbParameterCollection As DbParameterCollection
+            Get
+                Return Base.Parameters
+            End Get
+        End Property
+        Protected Overrides Property DbTransaction As DbTransaction
+            Get
+                Return Base.Transaction
+            End Get
+            Set(value As DbTransaction)
+                Base.Transaction = value
+            End Set
+        End Property
+        Public Overrides Sub Cancel()
+            Base.Cancel()
+        End Sub
+        Public Overrides Sub Prepare()
+            Base.Prepare()
+        End Sub
+        Public Overrides Function ExecuteNonQuery() As Integer
+            Return Base.ExecuteNonQuery()
+        End Function
+        Public Overrides Function ExecuteScalar() As Object
+            Return Base.ExecuteScalar()
+        End Function
+        Protected Overrides Function CreateDbParameter() As DbParameter
+            Return Base.CreateParameter()
+        End Function
+        Protected Overrides Function ExecuteDbDataReader(behavior As CommandBehavior) As DbDataReader
+            Return Base.ExecuteReader(behavior)
+        End Function
+    End Class
 End Module
