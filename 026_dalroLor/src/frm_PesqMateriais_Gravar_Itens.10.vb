@@ -34,8 +34,7 @@ Partial Public Class frm_PesqMateriais_Gravar_Itens
             Loading_Inicia(False)
 
             Ds_Pesquisa = New DataSet
-            Dim Adaptador As New OleDbDataAdapter()
-            Adaptador.Fill(Ds_Pesquisa, Executar_Consulta("SELECT * FROM DBO.SEL_MATERIAIS_PESQUISA_GRAVAR_ITEM WHERE (" & Filtro & ") ORDER BY DS_MATERIAL", Valores.ToArray()), "SEL_MATERIAIS_PESQUISA_GRAVAR_ITEM")
+            Preencher_DataSet(Ds_Pesquisa, Executar_Consulta("SELECT * FROM DBO.SEL_MATERIAIS_PESQUISA_GRAVAR_ITEM WHERE (" & Filtro & ") ORDER BY DS_MATERIAL", Valores.ToArray()), "SEL_MATERIAIS_PESQUISA_GRAVAR_ITEM")
 
             Bs_Pesquisa.DataSource = Ds_Pesquisa
             Bs_Pesquisa.DataMember = "SEL_MATERIAIS_PESQUISA_GRAVAR_ITEM"
