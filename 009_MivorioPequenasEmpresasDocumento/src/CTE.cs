@@ -3,6 +3,7 @@ using System.Security.Cryptography.X509Certificates;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Class;
 using Mivorio.PequenasEmpresas.Utils;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.PL_200a;
+using Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Eventos;
 using Mivorio.PequenasEmpresas.Utils.Resources.Enums;
 using Mivorio.PequenasEmpresas.Utils.Resources.Class;
@@ -80,9 +81,9 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos
         {
             // The Id is made of the UF code, the CNPJ, the literal 57, the series padded to 3
             // digits, and the start and end numbers padded to 9 digits each. Example: UF 42, CNPJ
-            // 12345678000199, series 1, numbers 10 to 20 give "ID421234567800019957001
-            // 000000010000000020".
-            return String.Format("ID{0}{1}57{2} {3}{4}", ((Int32)inutilizar.InformacoesInutilizacao.UF), inutilizar.InformacoesInutilizacao.CNPJ,
+            // 12345678000199, series 1, numbers 10 to 20 give
+            // "ID421234567800019957001000000010000000020".
+            return String.Format("ID{0}{1}57{2}{3}{4}", ((Int32)inutilizar.InformacoesInutilizacao.UF), inutilizar.InformacoesInutilizacao.CNPJ,
             inutilizar.InformacoesInutilizacao.Serie.ToString().SetZerosEsquerda(3),
             inutilizar.InformacoesInutilizacao.NumeroInicial.ToString().SetZerosEsquerda(9),
             inutilizar.InformacoesInutilizacao.NumeroFinal.ToString().SetZerosEsquerda(9));

@@ -10,6 +10,9 @@ using Org.BouncyCastle.Pkcs;
 using Org.BouncyCastle.Security;
 using Org.BouncyCastle.X509;
 
+// The CT-e and MDF-e tests point the library's settings at their stand-ins; Mono loads settings unsafely from two threads.
+[assembly: Xunit.CollectionBehavior(DisableTestParallelization = true)]
+
 namespace MivorioPequenasEmpresasDocumento.Tests
 {
     /// <summary>Certificado A1 autoassinado, feito uma vez por execução, para assinar os documentos.</summary>

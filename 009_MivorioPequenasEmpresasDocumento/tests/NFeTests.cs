@@ -5,6 +5,7 @@ using System.Security.Cryptography.Xml;
 using System.Xml;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._NFE.Resources.Class;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._NFE.Resources.Enums;
+using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Class;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Enums;
 using Mivorio.PequenasEmpresas.Utils.Resources.Enums;
 using Xunit;
@@ -17,15 +18,15 @@ namespace MivorioPequenasEmpresasDocumento.Tests
 
         internal static NFETransmitir Nota(CodigoSituacaoOperacao csosn = CodigoSituacaoOperacao.SimplesNacionalSemCredito)
         {
-            var florianopolis = new MunicipioUF { Codigo = 4205407, Nome = "Florianopolis", UF = (int)UnidadeFederativa.SC };
+            var florianopolis = new MunicipioUF { Codigo = 4205407, Nome = "Florianopolis", UF = UnidadeFederativa.SC };
             var endereco = new Endereco { Logradouro = "Rua das Flores", Numero = "100", Bairro = "Centro", CEP = "88010000", Fone = "4833334444", Municipio = florianopolis, Pais = new Pais { Codigo = 1058, Nome = "Brasil" } };
             return new NFETransmitir
             {
                 Identificacao = new Identificacao
                 {
-                    UF = (int)UnidadeFederativa.SC,
-                    Numero = "1234",
-                    Serie = "1",
+                    UF = UnidadeFederativa.SC,
+                    Numero = 1234,
+                    Serie = 1,
                     Modelo = 55,
                     NaturezaOperacao = "Venda de mercadoria",
                     Emissao = new DateTime(2024, 3, 15, 10, 30, 0),

@@ -1,2 +1,16 @@
+Imports Xunit.Abstractions
+
 ' The program keeps its connection and its screens in shared modules, so its tests run one at a time.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+' Building every screen leaves Mono's configuration without the test's "Empresarial" connection entry, which the
+' screens' data context reads: the screens test runs last.
+<Assembly: TestCollectionOrderer("dalroLor.Tests.Ordem", "dalroLor.Tests")>
+
+Public Class Ordem
+    Implements ITestCollectionOrderer
+
+    Public Function OrderTestCollections(Colecoes As IEnumerable(Of ITestCollection)) As IEnumerable(Of ITestCollection) Implements ITestCollectionOrderer.OrderTestCollections
+        Return Colecoes.OrderBy(Function(c) c.DisplayName.EndsWith(".TelasTests")).ThenBy(Function(c) c.DisplayName)
+    End Function
+
+End Class

@@ -8,8 +8,16 @@
 // a key from the manifests and events received; MDFeRecepcaoEvento/mdfeRecepcaoEvento registers a
 // signed cancellation or closing event of an authorized manifest. Numbers and protocols come from what
 // was received.
+// The MDF-e 1.00 services of the same host (SOAP 1.1 and 1.2, header mdfeCabecMsg, body mdfeDadosMsg):
+// GET .../<Service>.asmx?wsdl answers the WSDL of that service, whose address is this server;
+// MDFeRecepcao/mdfeRecepcaoLote receives a lot (enviMDFe) and answers a receipt, and
+// MDFeRetRecepcao/mdfeRetRecepcao answers, for that receipt, the protocol of the manifest or its
+// rejection, with the same checks as mdfeRecepcao; MDFeConsNaoEnc/mdfeConsNaoEnc lists the authorized
+// manifests of a CNPJ with no cancellation or closing; MDFeRecepcaoEvento also registers the inclusion
+// of a driver (110114, CPF with valid check digits) in an authorized manifest not yet cancelled or closed.
 using System;
 using System.Collections.Concurrent;
+using System.Collections.Generic;
 using System.IO;
 using System.IO.Compression;
 using System.Linq;
@@ -28,7 +36,17 @@ namespace SefazMdfeApi
         private static readonly XNamespace Soap12 = "http://www.w3.org/2003/05/soap-envelope";
         private const string VerAplic = "SefazMdfeApi_3.00";
         private readonly ConcurrentDictionary<string, Manifesto> manifestos = new ConcurrentDictionary<string, Manifesto>();
+        private readonly ConcurrentDictionary<string, XElement> lotes = new ConcurrentDictionary<string, XElement>();
         private long ultimoProtocolo;
+        private long ultimoRecibo;
+
+        /// <summary>Operation of each service, as its WSDL publishes it.</summary>
+        private static readonly Dictionary<string, string> OperacoesWsdl = new Dictionary<string, string>
+        {
+            { "MDFeStatusServico", "mdfeStatusServicoMDF" }, { "MDFeRecepcao", "mdfeRecepcaoLote" },
+            { "MDFeRetRecepcao", "mdfeRetRecepcao" }, { "MDFeConsulta", "mdfeConsultaMDF" },
+            { "MDFeRecepcaoEvento", "mdfeRecepcaoEvento" }, { "MDFeConsNaoEnc", "mdfeConsNaoEnc" },
+        };
 
         /// <summary>The operations received, in order (local name of the body element's wsdl namespace + operation).</summary>
         public ConcurrentQueue<string> Operacoes { get; } = new ConcurrentQueue<string>();
@@ -47,18 +65,30 @@ namespace SefazMdfeApi
 
         protected override LocalResponse Handle(LocalRequest request)
         {
+            if (request.Method == "GET")
+            {
+                var nome = Path.GetFileNameWithoutExtension(request.Path);
+                return OperacoesWsdl.TryGetValue(nome, out var operacaoWsdl)
+                    ? LocalResponse.Text(200, Wsdl(nome, operacaoWsdl, BaseUrl.TrimEnd('/') + request.Path), "text/xml; charset=utf-8")
+                    : LocalResponse.Text(404, "serviço desconhecido: " + request.Path, "text/plain");
+            }
+
             var envelope = XDocument.Parse(request.Body);
-            var dados = envelope.Descendants().First(e => e.Parent != null && e.Parent.Name == Soap12 + "Body");
+            var soap = envelope.Root.Name.Namespace;
+            var dados = envelope.Descendants().First(e => e.Parent != null && e.Parent.Name == soap + "Body");
             var servico = dados.Name.Namespace;
             var operacao = servico.NamespaceName.Substring(servico.NamespaceName.LastIndexOf('/') + 1);
             Operacoes.Enqueue(operacao);
 
             switch (operacao)
             {
-                case "MDFeStatusServico": return Soap(servico + "mdfeStatusServicoMDFResult", Status(envelope, dados.Elements().First()));
-                case "MDFeRecepcaoSinc": return Soap(servico + "mdfeRecepcaoResult", Receber(Descompactar(dados.Value)));
-                case "MDFeConsulta": return Soap(servico + "mdfeConsultaMDFResult", Consultar(dados.Elements().First()));
-                case "MDFeRecepcaoEvento": return Soap(servico + "mdfeRecepcaoEventoResult", RegistrarEvento(dados.Elements().First()));
+                case "MDFeStatusServico": return Soap(soap, servico + "mdfeStatusServicoMDFResult", Status(envelope, dados.Elements().First()));
+                case "MDFeRecepcaoSinc": return Soap(soap, servico + "mdfeRecepcaoResult", Receber(Descompactar(dados.Value)));
+                case "MDFeRecepcao": return Soap(soap, servico + "mdfeRecepcaoLoteResult", ReceberLote(dados.Elements().First()));
+                case "MDFeRetRecepcao": return Soap(soap, servico + "mdfeRetRecepcaoResult", ConsultarRecibo(dados.Elements().First()));
+                case "MDFeConsulta": return Soap(soap, servico + "mdfeConsultaMDFResult", Consultar(dados.Elements().First()));
+                case "MDFeConsNaoEnc": return Soap(soap, servico + "mdfeConsNaoEncResult", ConsultarNaoEncerrados(envelope, dados.Elements().First()));
+                case "MDFeRecepcaoEvento": return Soap(soap, servico + "mdfeRecepcaoEventoResult", RegistrarEvento(dados.Elements().First()));
                 default: return LocalResponse.Text(500, "serviço desconhecido: " + servico.NamespaceName, "text/plain");
             }
         }
@@ -93,7 +123,8 @@ namespace SefazMdfeApi
         {
             var documento = new XmlDocument { PreserveWhitespace = true };
             documento.LoadXml(xml);
-            var mdfe = XDocument.Parse(xml).Root;
+            var raiz = XDocument.Parse(xml).Root;
+            var mdfe = raiz.Name == Mdfe + "MDFe" ? raiz : raiz.Element(Mdfe + "MDFe");
             var inf = mdfe.Element(Mdfe + "infMDFe");
             var ide = inf.Element(Mdfe + "ide");
             var tpAmb = ide.Element(Mdfe + "tpAmb").Value;
@@ -117,6 +148,74 @@ namespace SefazMdfeApi
             var retorno = Retorno(tpAmb, cUF, "100", "Autorizado o uso do MDF-e");
             retorno.Add(new XElement(Mdfe + "protMDFe", new XAttribute("versao", "3.00"), InfProt(chave, novo)));
             return retorno;
+        }
+
+        /// <summary>Receives a lot of the 1.00 layout: its manifest goes through the checks of mdfeRecepcao
+        /// (the signature within the lot as sent) and the answer (protocol or rejection) waits under a new
+        /// receipt number.</summary>
+        private XElement ReceberLote(XElement envio)
+        {
+            var mdfe = envio.Element(Mdfe + "MDFe");
+            var xml = envio.ToString(SaveOptions.DisableFormatting);
+            Recebidos.Enqueue(xml);
+            var ide = mdfe.Element(Mdfe + "infMDFe").Element(Mdfe + "ide");
+            var tpAmb = ide.Element(Mdfe + "tpAmb").Value;
+            var cUF = ide.Element(Mdfe + "cUF").Value;
+            var retorno = Receber(xml);
+            var protocolo = retorno.Element(Mdfe + "protMDFe") ?? new XElement(Mdfe + "protMDFe", new XAttribute("versao", envio.Attribute("versao")?.Value),
+                new XElement(Mdfe + "infProt",
+                    new XElement(Mdfe + "tpAmb", tpAmb),
+                    new XElement(Mdfe + "verAplic", VerAplic),
+                    new XElement(Mdfe + "chMDFe", ((string)mdfe.Element(Mdfe + "infMDFe").Attribute("Id") ?? "").Replace("MDFe", "")),
+                    new XElement(Mdfe + "dhRecbto", DateTime.Now.ToString("yyyy-MM-ddTHH:mm:sszzz")),
+                    new XElement(Mdfe + "cStat", retorno.Element(Mdfe + "cStat").Value),
+                    new XElement(Mdfe + "xMotivo", retorno.Element(Mdfe + "xMotivo").Value)));
+            var recibo = cUF + "4" + Interlocked.Increment(ref ultimoRecibo).ToString("000000000000");
+            lotes[recibo] = protocolo;
+            return new XElement(Mdfe + "retEnviMDFe", new XAttribute("versao", envio.Attribute("versao")?.Value),
+                new XElement(Mdfe + "tpAmb", tpAmb),
+                new XElement(Mdfe + "cUF", cUF),
+                new XElement(Mdfe + "verAplic", VerAplic),
+                new XElement(Mdfe + "cStat", "103"),
+                new XElement(Mdfe + "xMotivo", "Lote recebido com sucesso"),
+                new XElement(Mdfe + "infRec",
+                    new XElement(Mdfe + "nRec", recibo),
+                    new XElement(Mdfe + "dhRecbto", DateTime.Now.ToString("yyyy-MM-ddTHH:mm:sszzz")),
+                    new XElement(Mdfe + "tMed", "1")));
+        }
+
+        private XElement ConsultarRecibo(XElement consulta)
+        {
+            var recibo = consulta.Element(Mdfe + "nRec")?.Value ?? "";
+            var achou = lotes.TryGetValue(recibo, out var protocolo);
+            return new XElement(Mdfe + "retConsReciMDFe", new XAttribute("versao", consulta.Attribute("versao")?.Value),
+                new XElement(Mdfe + "tpAmb", consulta.Element(Mdfe + "tpAmb")?.Value),
+                new XElement(Mdfe + "verAplic", VerAplic),
+                new XElement(Mdfe + "nRec", recibo),
+                new XElement(Mdfe + "cStat", achou ? "104" : "106"),
+                new XElement(Mdfe + "xMotivo", achou ? "Lote processado" : "Lote não localizado"),
+                new XElement(Mdfe + "cUF", recibo.Length >= 2 ? recibo.Substring(0, 2) : "43"),
+                achou ? protocolo : null);
+        }
+
+        /// <summary>The authorized manifests of the CNPJ (positions 7 to 20 of the key) in the environment
+        /// asked, with no cancellation or closing registered.</summary>
+        private XElement ConsultarNaoEncerrados(XDocument envelope, XElement consulta)
+        {
+            var tpAmb = consulta.Element(Mdfe + "tpAmb").Value;
+            var cnpj = consulta.Element(Mdfe + "CNPJ").Value;
+            var cUF = envelope.Descendants().FirstOrDefault(e => e.Name.LocalName == "mdfeCabecMsg")?.Elements().FirstOrDefault(e => e.Name.LocalName == "cUF")?.Value;
+            var abertos = manifestos.Where(m => m.Key.Substring(6, 14) == cnpj && m.Value.TpAmb == tpAmb && m.Value.Evento == null)
+                .OrderBy(m => m.Value.Protocolo)
+                .Select(m => new XElement(Mdfe + "infMDFe", new XElement(Mdfe + "chMDFe", m.Key), new XElement(Mdfe + "nProt", m.Value.Protocolo)))
+                .ToList();
+            return new XElement(Mdfe + "retConsMDFeNaoEnc", new XAttribute("versao", consulta.Attribute("versao")?.Value),
+                new XElement(Mdfe + "tpAmb", tpAmb),
+                new XElement(Mdfe + "verAplic", VerAplic),
+                new XElement(Mdfe + "cStat", abertos.Count > 0 ? "111" : "112"),
+                new XElement(Mdfe + "xMotivo", abertos.Count > 0 ? "Consulta não encerrados localizou MDF-e nessa situação" : "Consulta não encerrados não localizou MDF-e nessa situação"),
+                new XElement(Mdfe + "cUF", cUF),
+                abertos);
         }
 
         private XElement Consultar(XElement consulta)
@@ -151,14 +250,18 @@ namespace SefazMdfeApi
             var tpEvento = inf.Element(Mdfe + "tpEvento").Value;
             var detalhe = inf.Element(Mdfe + "detEvento").Elements().FirstOrDefault();
             var nProt = detalhe?.Element(Mdfe + "nProt")?.Value;
+            var inclusao = tpEvento == "110114";
+            var cpf = detalhe?.Element(Mdfe + "condutor")?.Element(Mdfe + "CPF")?.Value ?? "";
 
             string cStat, xMotivo, protocolo = null;
             if (!Assinado(documento, "#" + (string)inf.Attribute("Id")))
             { cStat = "297"; xMotivo = "Rejeição: Assinatura difere do calculado"; }
             else if (!manifestos.TryGetValue(chave, out var manifesto) || manifesto.TpAmb != tpAmb)
             { cStat = "217"; xMotivo = "Rejeição: MDF-e não consta na base de dados da SEFAZ"; }
-            else if (manifesto.Protocolo != nProt)
+            else if (!inclusao && manifesto.Protocolo != nProt)
             { cStat = "222"; xMotivo = "Rejeição: Protocolo de Autorização de Uso difere do cadastrado"; }
+            else if (inclusao && !CpfValido(cpf))
+            { cStat = "640"; xMotivo = "Rejeição: CPF do condutor inválido"; }
             else if (manifesto.Evento != null)
             { cStat = "609"; xMotivo = "Rejeição: MDF-e já possui evento de cancelamento ou encerramento"; }
             else
@@ -166,7 +269,7 @@ namespace SefazMdfeApi
                 cStat = "135";
                 xMotivo = "Evento registrado e vinculado a MDF-e";
                 protocolo = chave.Substring(0, 2) + "4" + DateTime.Now.ToString("yy") + Interlocked.Increment(ref ultimoProtocolo).ToString("0000000000");
-                manifesto.Evento = tpEvento;
+                if (!inclusao) manifesto.Evento = tpEvento;
             }
 
             var retorno = new XElement(Mdfe + "retEventoMDFe", new XAttribute("versao", "3.00"),
@@ -181,7 +284,7 @@ namespace SefazMdfeApi
                     new XElement(Mdfe + "nSeqEvento", inf.Element(Mdfe + "nSeqEvento").Value),
                     new XElement(Mdfe + "dhRegEvento", DateTime.Now.ToString("yyyy-MM-ddTHH:mm:sszzz")),
                     protocolo == null ? null : new XElement(Mdfe + "nProt", protocolo)));
-            if (protocolo != null)
+            if (protocolo != null && !inclusao)
                 manifestos[chave].EventoXml = new XElement(Mdfe + "procEventoMDFe", evento, retorno).ToString(SaveOptions.DisableFormatting);
             return retorno;
         }
@@ -218,6 +321,20 @@ namespace SefazMdfeApi
             return chave[43] - '0' == (resto < 2 ? 0 : 11 - resto);
         }
 
+        /// <summary>11 digits, not all the same, whose last two are the modulo-11 check digits.</summary>
+        private static bool CpfValido(string cpf)
+        {
+            if (cpf.Length != 11 || !cpf.All(char.IsDigit) || cpf.Distinct().Count() == 1) return false;
+            for (var n = 9; n <= 10; n++)
+            {
+                var soma = 0;
+                for (var i = 0; i < n; i++) soma += (cpf[i] - '0') * (n + 1 - i);
+                var resto = soma * 10 % 11 % 10;
+                if (cpf[n] - '0' != resto) return false;
+            }
+            return true;
+        }
+
         /// <summary>One enveloped signature that verifies with the certificate it carries and references the given Id.</summary>
         private static bool Assinado(XmlDocument documento, string referencia)
         {
@@ -230,11 +347,43 @@ namespace SefazMdfeApi
                 && signedXml.CheckSignature();
         }
 
-        private static LocalResponse Soap(XName resultado, XElement conteudo)
+        private static LocalResponse Soap(XNamespace soap, XName resultado, XElement conteudo)
         {
-            var envelope = new XElement(Soap12 + "Envelope", new XAttribute(XNamespace.Xmlns + "soap", Soap12),
-                new XElement(Soap12 + "Body", new XElement(resultado, conteudo)));
-            return LocalResponse.Text(200, envelope.ToString(SaveOptions.DisableFormatting), "application/soap+xml; charset=utf-8");
+            var envelope = new XElement(soap + "Envelope", new XAttribute(XNamespace.Xmlns + "soap", soap),
+                new XElement(soap + "Body", new XElement(resultado, conteudo)));
+            return LocalResponse.Text(200, envelope.ToString(SaveOptions.DisableFormatting), (soap == Soap12 ? "application/soap+xml" : "text/xml") + "; charset=utf-8");
+        }
+
+        /// <summary>The WSDL of a 1.00 service as the SVRS publishes it: SOAP 1.1 and 1.2 bindings of one
+        /// operation whose body (mdfeDadosMsg) and result are mixed XML, with the mdfeCabecMsg header.</summary>
+        private static string Wsdl(string servico, string operacao, string endereco)
+        {
+            var tns = "http://www.portalfiscal.inf.br/mdfe/wsdl/" + servico;
+            string Binding(string nome, string prefixo) =>
+                $@"<wsdl:binding name=""{nome}"" type=""tns:{servico}Soap""><{prefixo}:binding transport=""http://schemas.xmlsoap.org/soap/http""/>
+<wsdl:operation name=""{operacao}""><{prefixo}:operation soapAction=""{tns}/{operacao}"" style=""document""/>
+<wsdl:input><{prefixo}:body use=""literal""/><{prefixo}:header message=""tns:{operacao}mdfeCabecMsg"" part=""mdfeCabecMsg"" use=""literal""/></wsdl:input>
+<wsdl:output><{prefixo}:body use=""literal""/><{prefixo}:header message=""tns:{operacao}mdfeCabecMsg"" part=""mdfeCabecMsg"" use=""literal""/></wsdl:output>
+</wsdl:operation></wsdl:binding>";
+            return $@"<?xml version=""1.0"" encoding=""utf-8""?>
+<wsdl:definitions xmlns:soap=""http://schemas.xmlsoap.org/wsdl/soap/"" xmlns:soap12=""http://schemas.xmlsoap.org/wsdl/soap12/"" xmlns:s=""http://www.w3.org/2001/XMLSchema"" xmlns:tns=""{tns}"" xmlns:wsdl=""http://schemas.xmlsoap.org/wsdl/"" targetNamespace=""{tns}"">
+<wsdl:types><s:schema elementFormDefault=""qualified"" targetNamespace=""{tns}"">
+<s:element name=""mdfeDadosMsg""><s:complexType mixed=""true""><s:sequence><s:any/></s:sequence></s:complexType></s:element>
+<s:element name=""{operacao}Result""><s:complexType mixed=""true""><s:sequence><s:any/></s:sequence></s:complexType></s:element>
+<s:element name=""mdfeCabecMsg"" type=""tns:mdfeCabecMsg""/>
+<s:complexType name=""mdfeCabecMsg""><s:sequence><s:element minOccurs=""0"" maxOccurs=""1"" name=""cUF"" type=""s:string""/><s:element minOccurs=""0"" maxOccurs=""1"" name=""versaoDados"" type=""s:string""/></s:sequence><s:anyAttribute/></s:complexType>
+</s:schema></wsdl:types>
+<wsdl:message name=""{operacao}SoapIn""><wsdl:part name=""mdfeDadosMsg"" element=""tns:mdfeDadosMsg""/></wsdl:message>
+<wsdl:message name=""{operacao}SoapOut""><wsdl:part name=""{operacao}Result"" element=""tns:{operacao}Result""/></wsdl:message>
+<wsdl:message name=""{operacao}mdfeCabecMsg""><wsdl:part name=""mdfeCabecMsg"" element=""tns:mdfeCabecMsg""/></wsdl:message>
+<wsdl:portType name=""{servico}Soap""><wsdl:operation name=""{operacao}""><wsdl:input message=""tns:{operacao}SoapIn""/><wsdl:output message=""tns:{operacao}SoapOut""/></wsdl:operation></wsdl:portType>
+{Binding(servico + "Soap", "soap")}
+{Binding(servico + "Soap12", "soap12")}
+<wsdl:service name=""{servico}"">
+<wsdl:port name=""{servico}Soap"" binding=""tns:{servico}Soap""><soap:address location=""{endereco}""/></wsdl:port>
+<wsdl:port name=""{servico}Soap12"" binding=""tns:{servico}Soap12""><soap12:address location=""{endereco}""/></wsdl:port>
+</wsdl:service>
+</wsdl:definitions>";
         }
     }
 }

@@ -14,5 +14,17 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos.Properties
         [DefaultSettingValue("http://nfse2.patobranco.pr.gov.br/nfse.portal.integracao.teste/services.svc")]
         public string Mivorio_PequenasEmpresas_DocumentosEletronicos_WsProninHomologacao_NFSEServices
             => (string)this[nameof(Mivorio_PequenasEmpresas_DocumentosEletronicos_WsProninHomologacao_NFSEServices)];
+
+        /// <summary>Endereço (esquema e servidor) dos serviços de homologação do CT-e da SVRS.</summary>
+        [ApplicationScopedSetting]
+        [DefaultSettingValue("https://cte-homologacao.svrs.rs.gov.br")]
+        public string Mivorio_PequenasEmpresas_DocumentosEletronicos_CTe_SvrsHomologacao
+            => (string)this[nameof(Mivorio_PequenasEmpresas_DocumentosEletronicos_CTe_SvrsHomologacao)];
+
+        /// <summary>Endereço (esquema e servidor) dos serviços de homologação do MDF-e da SVRS.</summary>
+        [ApplicationScopedSetting]
+        [DefaultSettingValue("https://mdfe-homologacao.svrs.rs.gov.br")]
+        public string Mivorio_PequenasEmpresas_DocumentosEletronicos_MDFe_SvrsHomologacao
+            => (string)this[nameof(Mivorio_PequenasEmpresas_DocumentosEletronicos_MDFe_SvrsHomologacao)];
     }
 }

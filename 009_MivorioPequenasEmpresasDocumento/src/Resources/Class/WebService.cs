@@ -64,6 +64,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Class {
                 // Load WSDL in temp XML document
                 var wsdlXml = new XmlDocument();
                 wsdlXml.Load(stream);
+                stream.Close();
 
                 var typesNodes = wsdlXml.DocumentElement.GetElementsByTagName("types");
 

@@ -538,9 +538,9 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._MDFE.Resources.Class
                 qCTe = totalCargaTransportadaEDocumentos.CteQuantidade.ToString(),
                 qNFe = totalCargaTransportadaEDocumentos.NfeQuantidade.ToString(),
                 qMDFe = totalCargaTransportadaEDocumentos.MdfeQuantidade.ToString(),
-                vCarga = totalCargaTransportadaEDocumentos.ValorTotalCarga.ToString().Replace(".", ""),
+                vCarga = totalCargaTransportadaEDocumentos.ValorTotalCarga.ToString("0.00", System.Globalization.CultureInfo.InvariantCulture),
                 cUnid = totalCargaTransportadaEDocumentos.UnidadeMedida == UnidadeMedida.KG ? TMDFeInfMDFeTotCUnid.Item01 : TMDFeInfMDFeTotCUnid.Item02,
-                qCarga = totalCargaTransportadaEDocumentos.PesoBrutoTotal.ToString().Replace(".", "")
+                qCarga = totalCargaTransportadaEDocumentos.PesoBrutoTotal.ToString("0.0000", System.Globalization.CultureInfo.InvariantCulture)
             };
         }
 

@@ -113,7 +113,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._MDFE.Resources.Class
                 descEvento = evEncMDFeDescEvento.Encerramento,
                 nProt = mdfeEnce.Protocolo,
                 dtEnc = mdfeEnce.Encerramento.ToString("yyyy-MM-ddTHH:mm:ss"),
-                cUF = mdfeEnce.Uf,
+                cUF = (TCodUfIBGE)mdfeEnce.Uf,
                 cMun = mdfeEnce.MunicipioCodigo.ToString()
             };
 

@@ -87,5 +87,16 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFE.Resources.Class
         /// Contingencia do Documento Fiscal
         /// </summary>
         public bool Contingencia { get; set; }
+
+
+        /// <summary>
+        /// Data e hora da entrada em contingência
+        /// </summary>
+        public DateTime ContingenciaEntrada { get; set; }
+
+        /// <summary>
+        /// Justificativa da entrada em contingência
+        /// </summary>
+        public string ContingenciaJustificativaMotivo { get; set; }
     }
 }

@@ -1,27 +1,8 @@
 // Layout classes and enums that the code of this namespace uses, with the members it uses.
 namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFE.Resources.Class
 {
-    public partial class MunicipioUF
-    {
-        public int Codigo { get; set; }
-        public string Nome { get; set; }
-        public int UF { get; set; }
-    }
     public partial class NotaFiscalReferenciada
     {
-    }
-    public partial class Pais
-    {
-        public int Codigo { get; set; }
-        public string Nome { get; set; }
-    }
-    public partial class Pessoa
-    {
-        public string CNPJCPF { get; set; }
-        public string NomeRazaoSocial { get; set; }
-        public string NomeFantasia { get; set; }
-        public string IE { get; set; }
-        public string Email { get; set; }
     }
     public partial class Produto
     {

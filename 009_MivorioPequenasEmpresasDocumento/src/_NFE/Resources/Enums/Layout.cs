@@ -68,18 +68,6 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFE.Resources.Enums
     public enum FormatoImpressao
     {
     }
-    public partial class IdentificacaoNFeCTe
-    {
-        public string Numero { get; set; }
-        public global::System.DateTime Emissao { get; set; }
-        public string Serie { get; set; }
-        public int UF { get; set; }
-        public string NaturezaOperacao { get; set; }
-        public int FormaPagamento { get; set; }
-        public string VersaoProcesso { get; set; }
-        public global::System.DateTime ContingenciaEntrada { get; set; }
-        public string ContingenciaJustificativaMotivo { get; set; }
-    }
     public partial class IncentivoFiscal
     {
     }

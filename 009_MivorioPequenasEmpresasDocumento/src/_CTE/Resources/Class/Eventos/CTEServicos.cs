@@ -52,7 +52,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Ev
 
             // cUF must be the numeric state code, so the enum is cast to its integer value before
             // converting it to text.
-            cteCabecMsgValue.GetType().GetProperty("cUF").SetValue(cteCabecMsgValue, ((Int32)UFResponsavel).ToString(), null);
+            cteCabecMsgValue.GetType().GetProperty("cUF").SetValue(cteCabecMsgValue, ((Int32)da).ToString(), null);
             // The header's data version has to match the version of the message body; the bodies
             // built in this program also use "2.00".
             cteCabecMsgValue.GetType().GetProperty("versaoDados").SetValue(cteCabecMsgValue, "2.00", null);
@@ -198,7 +198,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Ev
         public CTERetorno EnviarDadosSEFAZ(TCTe cte)
         {
             //Pegar wsdl da classe responsavel
-            Wsdl wsdl = Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Static.WsdlService.GetWsdlOrService(Ambiente.Homologacao, UFResponsavel, Operacoes.Transmitir);
+            Wsdl wsdl = Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Static.WsdlService.GetWsdlOrService(Ambiente.Homologacao, da, Operacoes.Transmitir);
             //Envio de informaçõe e retorno do mesmo
 
             return GetCTERetorno(XmlUtils.Deserializar<TRetEnviCTe>(GetWebService(wsdl).ExecuteMethod<XmlNode>("cteRecepcaoLote", GetEnvioCte(cte)).OuterXml));
@@ -212,7 +212,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Ev
         public CTERetorno EnviarDadosSEFAZ(TConsReciCTe consReciCTe)
         {
             //Pegar wsdl da classe responsavel
-            Wsdl wsdl = Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Static.WsdlService.GetWsdlOrService(Ambiente.Homologacao, UFResponsavel, Operacoes.RetornoTransmitir);
+            Wsdl wsdl = Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Static.WsdlService.GetWsdlOrService(Ambiente.Homologacao, da, Operacoes.RetornoTransmitir);
             //Envio de informaçõe e retorno do mesmo
 
 
@@ -226,7 +226,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Ev
         public CTERetorno EnviarDadosSEFAZ(TConsSitCTe consSitCTe)
         {
             //Pegar wsdl da classe responsavel
-            Wsdl wsdl = Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Static.WsdlService.GetWsdlOrService(Ambiente.Homologacao, UFResponsavel, Operacoes.ConsultarProtocolo);
+            Wsdl wsdl = Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Static.WsdlService.GetWsdlOrService(Ambiente.Homologacao, da, Operacoes.ConsultarProtocolo);
             //Envio de informaçõe e retorno do mesmo
 
 
@@ -240,7 +240,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Ev
         public CTERetorno EnviarDadosSEFAZ(TConsStatServ consStatServ)
         {
             //Pegar wsdl da classe responsavel
-            Wsdl wsdl = Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Static.WsdlService.GetWsdlOrService(Ambiente.Homologacao, UFResponsavel, Operacoes.ConsultarStatusServico);
+            Wsdl wsdl = Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Static.WsdlService.GetWsdlOrService(Ambiente.Homologacao, da, Operacoes.ConsultarStatusServico);
             //Envio de informaçõe e retorno do mesmo
 
 
@@ -255,7 +255,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Ev
         public CTERetorno EnviarDadosSEFAZ(TEvento evento)
         {
             //Pegar wsdl da classe responsavel
-            Wsdl wsdl = Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Static.WsdlService.GetWsdlOrService(Ambiente.Homologacao, UFResponsavel, Operacoes.Evento);
+            Wsdl wsdl = Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Static.WsdlService.GetWsdlOrService(Ambiente.Homologacao, da, Operacoes.Evento);
             //Envio de informaçõe e retorno do mesmo
 
 
@@ -271,7 +271,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Ev
         public CTERetorno EnviarDadosSEFAZ(TInutCTe inut)
         {
             //Pegar wsdl da classe responsavel
-            Wsdl wsdl = Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Static.WsdlService.GetWsdlOrService(Ambiente.Homologacao, UFResponsavel, Operacoes.ConsultarProtocolo);
+            Wsdl wsdl = Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Static.WsdlService.GetWsdlOrService(Ambiente.Homologacao, da, Operacoes.Inutilizar);
             //Envio de informaçõe e retorno do mesmo
 
 

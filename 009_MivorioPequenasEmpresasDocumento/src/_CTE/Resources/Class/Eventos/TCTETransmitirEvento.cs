@@ -7,7 +7,7 @@ using System.Xml.Serialization;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Enums;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Interfaces;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Class;
-using MivorioPequenasEmpresasDocumentosEletronicos.Properties;
+using Mivorio.PequenasEmpresas.DocumentosEletronicos.Properties;
 using System.Security.Cryptography.Xml;
 using Mivorio.PequenasEmpresas.Utilitarios.Resources.Class.Certificados;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.PL_200a;
@@ -222,7 +222,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Ev
         {
             // A new service object is created with this instance's state, certificate and
             // environment, and the event is signed before it is sent.
-            return new CTEServicos(UFResponsavel, Certificado, Ambiente).EnviarDadosSEFAZ(CTeEvento(cteEvento));
+            return new CTEServicos(da, Certificado, Ambiente).EnviarDadosSEFAZ(CTeEvento(cteEvento));
         }
 
 

@@ -1158,7 +1158,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Ev
             ide.mod = TModCT.Item57;
             ide.serie = i.Serie.ToString();
             ide.nCT = i.Numero.ToString();
-            ide.dhEmi = i.Emissao.ToString("yyyy-MM-ddThh:MM:ss");
+            ide.dhEmi = i.Emissao.ToString("yyyy-MM-ddTHH:mm:ss");
             // Only a FormatoImpressao of 1 maps to Item1; every other value maps to Item2.
             ide.tpImp = i.FormatoImpressao == 1 ? TCTeInfCteIdeTpImp.Item1 : TCTeInfCteIdeTpImp.Item2;
             ide.tpAmb = Ambiente == Ambiente.Producao ? TAmb.Item1 : TAmb.Item2;

@@ -1,6 +1,7 @@
 using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Class;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.PL_200a;
 using Mivorio.PequenasEmpresas.Utilitarios;
+using Mivorio.PequenasEmpresas.Utils;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Enums;
 using System.Security.Cryptography.X509Certificates;
 using System.Security.Cryptography;
@@ -31,7 +32,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.PL
             // cCT pads Numero to eight digits, so 123 becomes "00000123", while nCT keeps it
             // unpadded as "123".
             TCTeInfCteIde ideCTe = new TCTeInfCteIde { 
-                cUF = cteTransmitir.Identificacao.UF, 
+                cUF = ReflectionUtils.GetEnumMemberWithMember<TCodUfIBGE>((int)cteTransmitir.Identificacao.UF), 
                 cCT = cteTransmitir.Identificacao.Numero.ToString("00000000"), 
                 CFOP = cteTransmitir.Identificacao.CFOP, 
                 natOp = cteTransmitir.Identificacao.NaturezaOperacao, 
@@ -46,15 +47,15 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.PL
                 verProc = "MivorioEmpresarial", 
                 cMunEnv = cteTransmitir.Identificacao.MunicipioEnvio.Codigo.ToString(), 
                 xMunEnv = cteTransmitir.Identificacao.MunicipioEnvio.Nome, 
-                UFEnv = cteTransmitir.Identificacao.MunicipioEnvio.UF, 
+                UFEnv = ReflectionUtils.GetEnumMemberWithMember<TUf>(cteTransmitir.Identificacao.MunicipioEnvio.UF.ToString()), 
                 modal = (TModTransp)cteTransmitir.Identificacao.Modal, 
                 tpServ = (TCTeInfCteIdeTpServ)cteTransmitir.Identificacao.TipoServico, 
                 cMunIni = cteTransmitir.Identificacao.MunicipioInicial.Codigo.ToString(), 
                 xMunIni = cteTransmitir.Identificacao.MunicipioInicial.Nome, 
-                UFIni = cteTransmitir.Identificacao.MunicipioInicial.UF, 
+                UFIni = ReflectionUtils.GetEnumMemberWithMember<TUf>(cteTransmitir.Identificacao.MunicipioInicial.UF.ToString()), 
                 cMunFim = cteTransmitir.Identificacao.MunicipioFinal.Codigo.ToString(), 
                 xMunFim = cteTransmitir.Identificacao.MunicipioFinal.Nome, 
-                UFFim = cteTransmitir.Identificacao.MunicipioFinal.UF, 
+                UFFim = ReflectionUtils.GetEnumMemberWithMember<TUf>(cteTransmitir.Identificacao.MunicipioFinal.UF.ToString()), 
                 retira = (TCTeInfCteIdeRetira)(cteTransmitir.Identificacao.Retira?1:0)                                              
             };
 
@@ -103,7 +104,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.PL
                     xCpl = cteTransmitir.Emitente.Endereco.Complemento,
                     cMun = cteTransmitir.Emitente.Endereco.Municipio.Codigo.ToString(),
                     xMun = cteTransmitir.Emitente.Endereco.Municipio.Nome,
-                    UF = cteTransmitir.Emitente.Endereco.Municipio.UF
+                    UF = ReflectionUtils.GetEnumMemberWithMember<TUF_sem_EX>(cteTransmitir.Emitente.Endereco.Municipio.UF.ToString())
                 }
             };
             return emitCte;

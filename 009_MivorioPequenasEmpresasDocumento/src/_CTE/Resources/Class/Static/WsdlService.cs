@@ -1,5 +1,6 @@
 using System;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Enums;
+using Mivorio.PequenasEmpresas.DocumentosEletronicos.Properties;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Class;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Enums;
 using Mivorio.PequenasEmpresas.Utils.Resources.Enums;
@@ -24,19 +25,19 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.St
                     // selects the homologation address.
                     return new Wsdl
                     {
-                        Url = ambiente == Ambiente.Producao ? "https://cte.svrs.rs.gov.br/ws/cterecepcao/CteRecepcao.asmx?wsdl" : "https://cte-homologacao.svrs.rs.gov.br/ws/cterecepcao/CteRecepcao.asmx?wsdl",
+                        Url = ambiente == Ambiente.Producao ? "https://cte.svrs.rs.gov.br/ws/cterecepcao/CteRecepcao.asmx?wsdl" : Settings.Default.Mivorio_PequenasEmpresas_DocumentosEletronicos_CTe_SvrsHomologacao + "/ws/cterecepcao/CteRecepcao.asmx?wsdl",
                         ServiceName = "CteRecepcao"
                     };
                 case Operacoes.RetornoTransmitir:
                     return new Wsdl
                     {
-                        Url = ambiente == Ambiente.Producao ? "https://cte.svrs.rs.gov.br/ws/cteretrecepcao/cteRetRecepcao.asmx?wsdl" : "https://cte-homologacao.svrs.rs.gov.br/ws/cteretrecepcao/cteRetRecepcao.asmx?wsdl",
+                        Url = ambiente == Ambiente.Producao ? "https://cte.svrs.rs.gov.br/ws/cteretrecepcao/cteRetRecepcao.asmx?wsdl" : Settings.Default.Mivorio_PequenasEmpresas_DocumentosEletronicos_CTe_SvrsHomologacao + "/ws/cteretrecepcao/cteRetRecepcao.asmx?wsdl",
                         ServiceName = "CteRetRecepcao"
                     };
                 case Operacoes.ConsultarStatusServico:
                     return new Wsdl
                     {
-                        Url = ambiente == Ambiente.Producao ? "https://cte.svrs.rs.gov.br/ws/ctestatusservico/CteStatusServico.asmx?wsdl" : "https://cte-homologacao.svrs.rs.gov.br/ws/ctestatusservico/CteStatusServico.asmx?wsdl",
+                        Url = ambiente == Ambiente.Producao ? "https://cte.svrs.rs.gov.br/ws/ctestatusservico/CteStatusServico.asmx?wsdl" : Settings.Default.Mivorio_PequenasEmpresas_DocumentosEletronicos_CTe_SvrsHomologacao + "/ws/ctestatusservico/CteStatusServico.asmx?wsdl",
                         ServiceName = "CteStatusServico"
                     };
                 // The registry lookup is not offered through this table and always throws.
@@ -45,26 +46,26 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.St
                 case Operacoes.ConsultarProtocolo:
                     return new Wsdl
                     {
-                        Url = ambiente == Ambiente.Producao ? "https://cte.svrs.rs.gov.br/ws/cteconsulta/CteConsulta.asmx?wsdl" : "https://cte-homologacao.svrs.rs.gov.br/ws/cteconsulta/CteConsulta.asmx?wsdl",
+                        Url = ambiente == Ambiente.Producao ? "https://cte.svrs.rs.gov.br/ws/cteconsulta/CteConsulta.asmx?wsdl" : Settings.Default.Mivorio_PequenasEmpresas_DocumentosEletronicos_CTe_SvrsHomologacao + "/ws/cteconsulta/CteConsulta.asmx?wsdl",
                         ServiceName = "CteConsulta"
                     };
                 case Operacoes.Inutilizar:
                     return new Wsdl
                     {
-                        Url = ambiente == Ambiente.Producao ? "https://cte.svrs.rs.gov.br/ws/cteinutilizacao/cteinutilizacao.asmx?wsdl" : "https://cte-homologacao.svrs.rs.gov.br/ws/cteinutilizacao/cteinutilizacao.asmx?wsdl",
+                        Url = ambiente == Ambiente.Producao ? "https://cte.svrs.rs.gov.br/ws/cteinutilizacao/cteinutilizacao.asmx?wsdl" : Settings.Default.Mivorio_PequenasEmpresas_DocumentosEletronicos_CTe_SvrsHomologacao + "/ws/cteinutilizacao/cteinutilizacao.asmx?wsdl",
                         ServiceName = "CteInutilizacao"
                     };
                 case Operacoes.Evento:
                     return new Wsdl
                     {
-                        Url = ambiente == Ambiente.Producao ? "https://cte.svrs.rs.gov.br/ws/cterecepcaoevento/cterecepcaoevento.asmx?wsdl" : "https://cte-homologacao.svrs.rs.gov.br/ws/cterecepcaoevento/cterecepcaoevento.asmx?wsdl",
+                        Url = ambiente == Ambiente.Producao ? "https://cte.svrs.rs.gov.br/ws/cterecepcaoevento/cterecepcaoevento.asmx?wsdl" : Settings.Default.Mivorio_PequenasEmpresas_DocumentosEletronicos_CTe_SvrsHomologacao + "/ws/cterecepcaoevento/cterecepcaoevento.asmx?wsdl",
                         ServiceName = "CteRecepcaoEvento"
                     };
                 // Any operation without its own case gets the event reception address and name.
                 default:
                     return new Wsdl
                     {
-                        Url = ambiente == Ambiente.Producao ? "https://cte.svrs.rs.gov.br/ws/cterecepcaoevento/cterecepcaoevento.asmx?wsdl" : "https://cte-homologacao.svrs.rs.gov.br/ws/cterecepcaoevento/cterecepcaoevento.asmx?wsdl",
+                        Url = ambiente == Ambiente.Producao ? "https://cte.svrs.rs.gov.br/ws/cterecepcaoevento/cterecepcaoevento.asmx?wsdl" : Settings.Default.Mivorio_PequenasEmpresas_DocumentosEletronicos_CTe_SvrsHomologacao + "/ws/cterecepcaoevento/cterecepcaoevento.asmx?wsdl",
                         ServiceName = "CteRecepcaoEvento"
                     };
             }

@@ -1,6 +1,7 @@
 using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Class;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Enums;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._MDFE.Resources.Enums;
+using Mivorio.PequenasEmpresas.DocumentosEletronicos.Properties;
 
 namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._MDFE.Resources.Class.Static
 {
@@ -21,25 +22,25 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._MDFE.Resources.Class.S
             // callers get no address and no error.
             switch (tipoOperacao)
             {
-                // In every case any environment other than Producao selects the test host,
-                // mdfe-homologacao.
+                // In every case any environment other than Producao selects the test host, whose
+                // scheme and server come from the MDFe_SvrsHomologacao setting.
                 case TipoOperacaoMDFe.MDFeRecepcao:
-                    wsdl.Url = ambiente == Ambiente.Producao ? "https://mdfe.svrs.rs.gov.br/ws/MDFerecepcao/MDFeRecepcao.asmx?wsdl" : "https://mdfe-homologacao.svrs.rs.gov.br/ws/MDFerecepcao/MDFeRecepcao.asmx?wsdl";
+                    wsdl.Url = ambiente == Ambiente.Producao ? "https://mdfe.svrs.rs.gov.br/ws/MDFerecepcao/MDFeRecepcao.asmx?wsdl" : Settings.Default.Mivorio_PequenasEmpresas_DocumentosEletronicos_MDFe_SvrsHomologacao + "/ws/MDFerecepcao/MDFeRecepcao.asmx?wsdl";
                     break;
                 case TipoOperacaoMDFe.MDFeRetRecepcao:
-                    wsdl.Url = ambiente == Ambiente.Producao ? "https://mdfe.svrs.rs.gov.br/ws/MDFeRetRecepcao/MDFeRetRecepcao.asmx?wsdl" : "https://mdfe-homologacao.svrs.rs.gov.br/ws/MDFeRetRecepcao/MDFeRetRecepcao.asmx?wsdl";
+                    wsdl.Url = ambiente == Ambiente.Producao ? "https://mdfe.svrs.rs.gov.br/ws/MDFeRetRecepcao/MDFeRetRecepcao.asmx?wsdl" : Settings.Default.Mivorio_PequenasEmpresas_DocumentosEletronicos_MDFe_SvrsHomologacao + "/ws/MDFeRetRecepcao/MDFeRetRecepcao.asmx?wsdl";
                     break;
                 case TipoOperacaoMDFe.MDFeRecepcaoEvento:
-                    wsdl.Url = ambiente == Ambiente.Producao ? "https://mdfe.svrs.rs.gov.br/ws/MDFeRecepcaoEvento/MDFeRecepcaoEvento.asmx?wsdl" : "https://mdfe-homologacao.svrs.rs.gov.br/ws/MDFeRecepcaoEvento/MDFeRecepcaoEvento.asmx?wsdl";
+                    wsdl.Url = ambiente == Ambiente.Producao ? "https://mdfe.svrs.rs.gov.br/ws/MDFeRecepcaoEvento/MDFeRecepcaoEvento.asmx?wsdl" : Settings.Default.Mivorio_PequenasEmpresas_DocumentosEletronicos_MDFe_SvrsHomologacao + "/ws/MDFeRecepcaoEvento/MDFeRecepcaoEvento.asmx?wsdl";
                     break;
                 case TipoOperacaoMDFe.MDFeConsulta:
-                    wsdl.Url = ambiente == Ambiente.Producao ? "https://mdfe.svrs.rs.gov.br/ws/MDFeConsulta/MDFeConsulta.asmx?wsdl" : "https://mdfe-homologacao.svrs.rs.gov.br/ws/MDFeConsulta/MDFeConsulta.asmx?wsdl";
+                    wsdl.Url = ambiente == Ambiente.Producao ? "https://mdfe.svrs.rs.gov.br/ws/MDFeConsulta/MDFeConsulta.asmx?wsdl" : Settings.Default.Mivorio_PequenasEmpresas_DocumentosEletronicos_MDFe_SvrsHomologacao + "/ws/MDFeConsulta/MDFeConsulta.asmx?wsdl";
                     break;
                 case TipoOperacaoMDFe.MDFeStatusServico:
-                    wsdl.Url = ambiente == Ambiente.Producao ? "https://mdfe.svrs.rs.gov.br/ws/MDFeStatusServico/MDFeStatusServico.asmx?wsdl" : "https://mdfe-homologacao.svrs.rs.gov.br/ws/MDFeStatusServico/MDFeStatusServico.asmx?wsdl";
+                    wsdl.Url = ambiente == Ambiente.Producao ? "https://mdfe.svrs.rs.gov.br/ws/MDFeStatusServico/MDFeStatusServico.asmx?wsdl" : Settings.Default.Mivorio_PequenasEmpresas_DocumentosEletronicos_MDFe_SvrsHomologacao + "/ws/MDFeStatusServico/MDFeStatusServico.asmx?wsdl";
                     break;
                 case TipoOperacaoMDFe.MDFeConsNaoEnc:
-                    wsdl.Url = ambiente == Ambiente.Producao ? "https://mdfe.svrs.rs.gov.br/ws/MDFeConsNaoEnc/MDFeConsNaoEnc.asmx?wsdl" : "https://mdfe-homologacao.svrs.rs.gov.br/ws/MDFeConsNaoEnc/MDFeConsNaoEnc.asmx?wsdl";
+                    wsdl.Url = ambiente == Ambiente.Producao ? "https://mdfe.svrs.rs.gov.br/ws/MDFeConsNaoEnc/MDFeConsNaoEnc.asmx?wsdl" : Settings.Default.Mivorio_PequenasEmpresas_DocumentosEletronicos_MDFe_SvrsHomologacao + "/ws/MDFeConsNaoEnc/MDFeConsNaoEnc.asmx?wsdl";
                     break;
             }
 

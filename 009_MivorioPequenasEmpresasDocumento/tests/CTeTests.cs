@@ -1,0 +1,182 @@
+using System;
+using System.Collections.Generic;
+using System.Linq;
+using System.Security.Cryptography.Xml;
+using System.Xml;
+using Mivorio.PequenasEmpresas.DocumentosEletronicos;
+using Mivorio.PequenasEmpresas.DocumentosEletronicos.Properties;
+using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Class;
+using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Enums;
+using Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class;
+using Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Envolvidos;
+using Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Eventos;
+using Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Imposto;
+using Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Informacoes;
+using Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Outros;
+using Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Enums;
+using Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Imposto;
+using Mivorio.PequenasEmpresas.Utils.Resources.Enums;
+using SefazCteApi;
+using Xunit;
+
+namespace MivorioPequenasEmpresasDocumento.Tests
+{
+    /// <summary>
+    /// CT-e 2.00 pela entrada CTE, com o endereço dos serviços da SVRS apontado para o stand-in pela
+    /// configuração (CTe_SvrsHomologacao).
+    /// </summary>
+    public class CTeTests
+    {
+        private const string Cte = "http://www.portalfiscal.inf.br/cte";
+
+        private static CTE Cliente(SefazCteApiServer servidor)
+        {
+            Settings.Default["Mivorio_PequenasEmpresas_DocumentosEletronicos_CTe_SvrsHomologacao"] = servidor.BaseUrl.TrimEnd('/');
+            return new CTE(UnidadeFederativa.SC, CertificadoTeste.Certificado, Ambiente.Homologacao);
+        }
+
+        private static Endereco Endereco(int codigo, string municipio, UnidadeFederativa uf) => new Endereco
+        {
+            Logradouro = "Rua das Flores", Numero = "100", Bairro = "Centro", CEP = "88010000",
+            Municipio = new MunicipioUF { Codigo = codigo, Nome = municipio, UF = uf },
+            Pais = new Pais { Codigo = 1058, Nome = "Brasil" }
+        };
+
+        internal static CTETransmitir Conhecimento(int numero = 1234) => new CTETransmitir
+        {
+            Identificacao = new Identificacao
+            {
+                UF = UnidadeFederativa.SC, Numero = numero, Serie = 1, Emissao = new DateTime(2024, 5, 10, 14, 35, 0),
+                CFOP = "5353", NaturezaOperacao = "Prestacao de servico de transporte", FormaPagamento = 1, FormatoImpressao = 1,
+                TipoEmissao = (TipoEmissao)1, TipoCTe = TipoCTE.Normal, Modal = (TipoModal)1, TipoServico = (TipoServico)0, Tomador = (TipoTomador)3,
+                MunicipioEnvio = new MunicipioUF { Codigo = 4205407, Nome = "Florianopolis", UF = UnidadeFederativa.SC },
+                MunicipioInicial = new MunicipioUF { Codigo = 4205407, Nome = "Florianopolis", UF = UnidadeFederativa.SC },
+                MunicipioFinal = new MunicipioUF { Codigo = 4106902, Nome = "Curitiba", UF = UnidadeFederativa.PR }
+            },
+            DadosComplementares = new DadosComplementares { FluxoCarga = new FluxoCarga { SiglaOrigem = "FLN", SiglaDestino = "CWB" }, ObservacoesGerais = "Teste" },
+            Emitente = new Emitente { CNPJCPF = "11222333000181", NomeRazaoSocial = "TRANSPORTES TESTE LTDA", NomeFantasia = "TESTE", IE = "251234567", Telefone = "4833334444", Endereco = Endereco(4205407, "Florianopolis", UnidadeFederativa.SC) },
+            Remetente = new Remetente { CNPJCPF = "12345678000195", NomeRazaoSocial = "REMETENTE LTDA", IE = "250000001", Endereco = Endereco(4205407, "Florianopolis", UnidadeFederativa.SC) },
+            Destinatario = new Destinatario { CNPJCPF = "12345678909", NomeRazaoSocial = "DESTINATARIO", IE = "ISENTO", SUFRAMA = "", Endereco = Endereco(4106902, "Curitiba", UnidadeFederativa.PR) },
+            ValorPrestacaoServico = new ValorPrestacao { ValorTotal = 350m, ValoreReceber = 350m, ComponentesFrete = new List<ComponentesFrete> { new ComponentesFrete { Nome = "FRETE PESO", ValorComponente = 350m } } },
+            Impostos = new Impostos { ICMSTributado = new ICMSTributado { CST = CST.Normal, BasedeCalculo = 350m, AliquotaICMS = 12m, ValorICMS = 42m } },
+            CteNormal = new InformacoesCTeNormal
+            {
+                InformacoesCarga = new InformacoesCarga { ValorTotalCarga = 10000m, ProdutoPredominante = "MOVEIS", QuantidadesCarga = new List<QuantidadesCarga> { new QuantidadesCarga { UnidadeCarga = (UnidadesCarga)1, TipodaMedida = "PESO BRUTO", Quantidade = 1500m } } },
+                InformacoesDocumentos = new InformacoesDocumentos { InformacoesNFE = new List<InformacoesNFE> { new InformacoesNFE { ChavedeAcesso = "42240512345678000195550010000000011000000015", DataPrevistaEntrega = new DateTime(2024, 5, 12) } } },
+                InformacoesModal = new InformacoesModal { ModalRodoviario = new InformacoesModalRodoviario { RNTRC = "12345678", DataPrevista = new DateTime(2024, 5, 12) } }
+            }
+        };
+
+        [Fact]
+        public void Consulta_o_status_do_servico()
+        {
+            using (var servidor = new SefazCteApiServer())
+            {
+                var retorno = Cliente(servidor).ConsultarStatus();
+
+                Assert.Equal("107 - Servico em Operacao", retorno.Mensagens.Single());
+                Assert.Equal(new[] { "cteStatusServicoCT" }, servidor.Operacoes);
+            }
+        }
+
+        [Fact]
+        public void Transmite_o_CTe_assinado_e_devolve_o_protocolo_de_autorizacao()
+        {
+            using (var servidor = new SefazCteApiServer())
+            {
+                var retorno = Cliente(servidor).TransmitirConhecimento(Conhecimento());
+
+                Assert.Equal(new[] { "104 - Lote processado", "100 - Autorizado o uso do CT-e" }, retorno.Mensagens);
+                Assert.Single(retorno.Protocolos);
+                Assert.Equal(new[] { "cteRecepcaoLote", "cteRetRecepcao" }, servidor.Operacoes);
+
+                // O CT-e recebido: chave de 44 dígitos (UF 42, AAMM 2405, CNPJ, modelo 57, série 001, número 000001234),
+                // emissão às 14:35 e a assinatura sobre infCte conferindo.
+                var documento = new XmlDocument { PreserveWhitespace = true };
+                documento.LoadXml(servidor.Recebidos.First());
+                var ns = new XmlNamespaceManager(documento.NameTable);
+                ns.AddNamespace("c", Cte);
+                var infCte = (XmlElement)documento.SelectSingleNode("//c:CTe/c:infCte", ns);
+                Assert.StartsWith("CTe4224051122233300018157001000001234", infCte.GetAttribute("Id"));
+                Assert.Equal("2024-05-10T14:35:00", documento.SelectSingleNode("//c:ide/c:dhEmi", ns).InnerText);
+                var signedXml = new SignedXml(documento);
+                signedXml.LoadXml((XmlElement)documento.GetElementsByTagName("Signature", SignedXml.XmlDsigNamespaceUrl)[0]);
+                Assert.True(signedXml.CheckSignature(CertificadoTeste.Certificado, true));
+            }
+        }
+
+        [Fact]
+        public void Um_CTe_recusado_vem_com_o_motivo_e_sem_protocolo()
+        {
+            using (var servidor = new SefazCteApiServer())
+            {
+                var cte = Cliente(servidor);
+                cte.TransmitirConhecimento(Conhecimento());
+                var retorno = cte.TransmitirConhecimento(Conhecimento());
+
+                Assert.Equal("104 - Lote processado", retorno.Mensagens[0]);
+                Assert.StartsWith("204 - Rejeicao: Duplicidade de CT-e", retorno.Mensagens[1]);
+                Assert.Empty(retorno.Protocolos);
+            }
+        }
+
+        [Fact]
+        public void Consulta_a_situacao_do_CTe_pela_chave()
+        {
+            using (var servidor = new SefazCteApiServer())
+            {
+                var cte = Cliente(servidor);
+                cte.TransmitirConhecimento(Conhecimento());
+                var chave = XDocumentChave(servidor);
+
+                Assert.Equal("100 - Autorizado o uso do CT-e", cte.Consultar(chave).Mensagens.Single());
+                Assert.Equal("217 - Rejeicao: CT-e nao consta na base de dados da SEFAZ", cte.Consultar(chave.Substring(0, 43) + "9").Mensagens.Single());
+            }
+        }
+
+        [Fact]
+        public void Cancela_o_CTe_autorizado_por_evento()
+        {
+            using (var servidor = new SefazCteApiServer())
+            {
+                var cte = Cliente(servidor);
+                var protocolo = cte.TransmitirConhecimento(Conhecimento()).Protocolos.Single();
+                var chave = XDocumentChave(servidor);
+                var evento = new CTEEvento
+                {
+                    Orgao = 42, CNPJ = "11222333000181", ChaveCTE = chave, DataHoraEvento = new DateTime(2024, 5, 10, 15, 0, 0),
+                    TipoEvento = 110111, Sequencial = "01",
+                    DetalheEvento = new DetalheEvento { EventoCancelamento = new EventoCancelamento { NumeroProtocolo = protocolo, Justificativa = "Frete lancado em duplicidade" } }
+                };
+
+                Assert.Equal("135 - Evento registrado e vinculado ao CT-e", cte.Evento(evento).Mensagens.Single());
+                Assert.Equal("101 - Cancelamento de CT-e homologado", cte.Consultar(chave).Mensagens.Single());
+            }
+        }
+
+        [Fact]
+        public void Inutiliza_a_faixa_de_numeros_com_o_Id_da_faixa()
+        {
+            using (var servidor = new SefazCteApiServer())
+            {
+                var inutilizar = new CTEInutilizar
+                {
+                    InformacoesInutilizacao = new InformacoesInutilizacao
+                    {
+                        UF = UnidadeFederativa.SC, AnoInutilizacao = 24, CNPJ = "11222333000181", Modelo = 57, Serie = 1,
+                        NumeroInicial = 10, NumeroFinal = 20, Justificativa = "Numeracao pulada por falha do sistema"
+                    }
+                };
+
+                var retorno = Cliente(servidor).Inutilizacao(inutilizar);
+
+                Assert.Equal("102 - Inutilizacao de numero homologado", retorno.Mensagens.Single());
+                Assert.Equal(new[] { "cteInutilizacaoCT" }, servidor.Operacoes);
+                Assert.Contains("Id=\"ID42112223330001815700100000001000000002" + "0\"", servidor.Recebidos.Single());
+            }
+        }
+
+        private static string XDocumentChave(SefazCteApiServer servidor)
+            => System.Xml.Linq.XDocument.Parse(servidor.Recebidos.First()).Descendants(System.Xml.Linq.XName.Get("infCte", Cte)).Single().Attribute("Id").Value.Substring(3);
+    }
+}

@@ -1,0 +1,155 @@
+using System;
+using System.Linq;
+using System.Reflection;
+using System.Security.Cryptography.X509Certificates;
+using System.Xml.Schema;
+using Mivorio.PequenasEmpresas.DocumentosEletronicos.Properties;
+using Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Resources.Class;
+using Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Resources.Class.Abstract;
+using Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Resources.Enums;
+using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Enums;
+using Mivorio.PequenasEmpresas.Utils;
+using Xunit;
+
+namespace MivorioPequenasEmpresasDocumento.Tests
+{
+    /// <summary>
+    /// Cada provedor de NFS-e monta o seu pedido de envio e o valida contra os schemas embutidos
+    /// (Properties/Schemas); nada vai a um serviço.
+    /// </summary>
+    public class NFSeSchemasTests
+    {
+        private static NFSETransmitir Nota() => new NFSETransmitir
+        {
+            Numero = "77",
+            Serie = "A1",
+            NumeroLote = "5",
+            DataEmissao = new DateTime(2024, 3, 15, 9, 0, 0),
+            DataCompetencia = new DateTime(2024, 3, 15),
+            NaturezaOperacao = NaturezaOperacao.TributacaoNoMunicipio,
+            RegimeEspecialTributacao = RegimeEspecialTributacao.Microempresa,
+            OptanteSimplesNacional = Confirmacao.Sim,
+            IncentivadorCultural = Confirmacao.Nao,
+            Status = Status.Normal,
+            Observacao = "Obs",
+            Usuario = "usuario",
+            Senha = "senha",
+            Prestador = new Prestador
+            {
+                CPFCNPJ = "11222333000181", IM = "12345", CCM = "12345", CMC = "12345", InscricaoMobiliaria = 12345,
+                RazaoSocial = "Empresa Teste", Email = "empresa@teste.com.br", telefoneDDD = "53", telefone = "32221111",
+                CodigoMunicipio = 4304507, CodigoPais = 1058, CodigoSiafi = 8791,
+                Endereco = new Endereco { Logradouro = "Rua B", Numero = "1", Bairro = "Centro", CEP = "96600000", CodigoMunicipio = 4304507, UF = "RS" }
+            },
+            Tomador = new Tomador
+            {
+                CPFCNPJ = "12345678909", RazaoSocial = "Cliente Teste", TelefoneDDD = "53", Telefone = "32221111", Email = "cliente@teste.com.br",
+                CodigoMunicipio = 4304507, IM = "1", IE = "1",
+                Endereco = new Endereco { Logradouro = "Rua A", Numero = "10", Bairro = "Centro", CEP = "96600000", CodigoMunicipio = 4304507, UF = "RS" }
+            },
+            Servico = new Servico
+            {
+                ItemListaServico = "0107", CodigoCnae = 6201500, CodigoTributacaoMunicipio = "0107", Discriminacao = "Suporte tecnico",
+                DescricaoServico = "Suporte tecnico", Quantidade = 1, Unidade = "UN", CodigoMunicipio = 4304507,
+                ValorServico = 100m, BaseCalculo = 100m, Aliquota = 0.02m, ValorIss = 2m, ValorLiquidoNfse = 100m, IssRetido = Confirmacao.Nao
+            },
+            Obra = new Obra { Codigo = 1, CodigoObra = 1, Descricao = "Obra", CodigoART = "1" }
+        };
+
+        private static NotaEletronicaServico Provedor(string nome)
+        {
+            var tipo = typeof(NotaEletronicaServico).Assembly.GetTypes().Single(t => t.Name == nome);
+            var construtor = tipo.GetConstructors().OrderBy(c => c.GetParameters().Length).First();
+            var configuracao = new NFSEConfiguracao { EnderecoWsdl = "http://127.0.0.1:9/servico.svc" };
+            return (NotaEletronicaServico)construtor.Invoke(construtor.GetParameters().Select(p =>
+                p.ParameterType == typeof(X509Certificate2) ? CertificadoTeste.Certificado
+                : p.ParameterType == typeof(Ambiente) ? Ambiente.Homologacao
+                : p.ParameterType == typeof(NFSEConfiguracao) ? configuracao
+                : p.ParameterType == typeof(bool) ? (object)false : null).ToArray());
+        }
+
+        /// <summary>
+        /// Monta o pedido de envio como o provedor o monta antes de chamar o serviço (a validação
+        /// contra os schemas corre aí). Os provedores que não chamam serviço algum não dão parâmetros
+        /// e montam o XML no próprio Transmitir.
+        /// </summary>
+        private static void MontarEnvio(NotaEletronicaServico provedor, NFSETransmitir dados)
+        {
+            const BindingFlags protegido = BindingFlags.NonPublic | BindingFlags.Instance;
+            typeof(NotaEletronicaServico).GetProperty("NFSETransmitir", protegido).SetValue(provedor, dados);
+            try
+            {
+                if (typeof(NotaEletronicaServico).GetMethod("GetWebMethodParamsTransmitir", protegido).Invoke(provedor, null) == null)
+                    provedor.Transmitir(dados);
+            }
+            catch (TargetInvocationException e)
+            {
+                throw e.InnerException;
+            }
+        }
+
+        private static string Schema(string nome) => (string)typeof(Resources).GetProperty(nome, BindingFlags.NonPublic | BindingFlags.Static).GetValue(null);
+
+        [Theory]
+        [InlineData("NotaAgili", "Agili_nfse")]
+        [InlineData("NotaAnchieta", "anchieta_nfse")]
+        [InlineData("NotaBhIss", "BhIss_nfse")]
+        [InlineData("NotaNotaLegal", "BhIss_nfse")]
+        [InlineData("NotaNfseSinsoft", "BhIss_nfse")]
+        [InlineData("NotaBoaNota", "BoaNota_nfse")]
+        [InlineData("NotaNfseCanoas", "Canoas_nfse", "Canoas_core")]
+        [InlineData("NotaCoplan", "Coplan_nfse")]
+        [InlineData("NotaDbSeller", "DbSeller_nfse")]
+        [InlineData("NotaSaoBorja", "DbSeller_nfse")]
+        [InlineData("NotaDigifred", "Digifred_nfse")]
+        [InlineData("NotaDueto", "Dueto_nfse")]
+        [InlineData("NotaNfseDuqueCaxias", "DuqueCaxias_nfse", "DuqueCaxias_Tipos_NFSe")]
+        [InlineData("NotaFiorilli", "Fiorilli_nfse")]
+        [InlineData("NotaFiorilliItaituba", "Fiorilli_nfse")]
+        [InlineData("NotaNfseFlorianopolis", "Florianopolis_nfse")]
+        [InlineData("NotaFlyNota", "FlyNota_nfse_v01")]
+        [InlineData("NotaGaspar", "Gaspar_nfse")]
+        [InlineData("NotaGinfes", "Ginfes_servico_enviar_lote_rps_envio_v03", "Ginfes_tipos_v03")]
+        [InlineData("NotaIPM", "IPM_schema")]
+        [InlineData("NotaIPMWs", "IPM_schema")]
+        [InlineData("NotaIsse", "Isse_nfse_v2_01")]
+        [InlineData("NotaIssLondrina", "nfse_londrina")]
+        [InlineData("NotaIssNet", "IssNet_servico_enviar_lote_rps_envio", "IssNet_tipos_complexos")]
+        [InlineData("NotaNfseJaguariuna", "Jaguariuna_nfse")]
+        [InlineData("NotaNfseJoaoPessoa", "nfse_JoaoPessoa")]
+        [InlineData("NotaNatalense", "Natalense_nfse")]
+        [InlineData("NotaOsasco", "Osasco_nfse")]
+        [InlineData("NotaProdata", "Prodata_nfse")]
+        [InlineData("NotaPortoVelho", "Prodata_nfse")]
+        [InlineData("NotaPronin", "Pronin_nfse", "Pronin_nfse_tipos_complexos")]
+        [InlineData("NotaProninV2", "proninv2_nfse")]
+        [InlineData("NotaPublica", "Publica_nfse")]
+        [InlineData("NotaRecife", "Recife_tipos_nfse_v01")]
+        [InlineData("NotaSalvador", "nfse_salvador")]
+        [InlineData("NotaSantana", "Santana_nfse")]
+        [InlineData("NotaSaoJosePinhais", "Sao_Jose_Pinhais_Enviar_lote_rps_envio_v03", "Sao_Jose_Pinhais_tipos_v03")]
+        [InlineData("NotaSaoLeopoldo", "Sao_Leopoldo_nfse")]
+        [InlineData("NotaSmarapd", "Smarapd_spd_envio")]
+        [InlineData("NotaTinus", "Tinus_nfse")]
+        [InlineData("NotaTiplan", "Tiplan_nfse", "tiplan_nfse2")]
+        public void O_envio_que_o_provedor_monta_passa_nos_schemas_que_ele_embute(string provedor, params string[] schemas)
+        {
+            Assert.All(schemas, nome => Assert.NotNull(Schema(nome)));
+
+            MontarEnvio(Provedor(provedor), Nota());
+        }
+
+        [Fact]
+        public void Um_lote_sem_elemento_obrigatorio_e_recusado()
+        {
+            var provedor = Provedor("NotaAnchieta");
+            MontarEnvio(provedor, Nota());
+            var xml = (string)typeof(NotaEletronicaServico).GetProperty("Xml", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(provedor);
+
+            var erro = Assert.Throws<XmlSchemaValidationException>(() =>
+                XmlUtils.ValidadeSchema(xml.Replace("<QuantidadeRps>1</QuantidadeRps>", ""), Resources.anchieta_nfse, Resources.anchieta_xmldsig_core_schema20020212));
+
+            Assert.Contains("QuantidadeRps", erro.Message);
+        }
+    }
+}
