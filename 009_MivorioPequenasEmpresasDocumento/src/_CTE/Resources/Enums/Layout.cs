@@ -43,16 +43,10 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Enums
     public enum TipoModal { }
     /// <summary>tpServ: 0 normal, 1 subcontratação, 2 redespacho, 3 redespacho intermediário, 4 multimodal.</summary>
     public enum TipoServico { }
-    /// <summary>tpProp do proprietário do veículo: 0 TAC agregado, 1 TAC independente, 2 outros.</summary>
-    public enum TipoProprietario { }
     /// <summary>tpProp do veículo: 0 próprio (P), 1 terceiro (T).</summary>
     public enum TipoPropriedade { }
     /// <summary>tpVeic: 0 tração, 1 reboque.</summary>
     public enum TipoVeiculo { }
-    /// <summary>tpRod: 0 não aplicável, 1 truck, 2 toco, 3 cavalo mecânico, 4 VAN, 5 utilitário, 6 outros.</summary>
-    public enum TipoRodado { }
-    /// <summary>tpCar: 0 não aplicável, 1 aberta, 2 fechada/baú, 3 granelera, 4 porta container, 5 sider.</summary>
-    public enum TipoCarroceria { }
     /// <summary>tpUnidTransp: 1 rodoviário tração, 2 rodoviário reboque, 3 navio, 4 balsa, 5 aeronave, 6 vagão, 7 outros.</summary>
     public enum TipoUnidadeTransporte { }
     /// <summary>tpUnidCarga: 1 container, 2 ULD, 3 pallet, 4 outros.</summary>

@@ -1,6 +1,7 @@
 using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Class;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Class.Abstract;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Enums;
+using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Enums;
 
 namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Informacoes
 {

@@ -1,5 +1,6 @@
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Informacoes;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Enums;
+using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Enums;
 
 namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Outros
 {
