@@ -92,6 +92,7 @@ namespace MivorioPequenasEmpresasDocumento.Tests
 
         [Theory]
         [InlineData("NotaAgili", "Agili_nfse")]
+        [InlineData("NotaAbase", "anchieta_nfse")]
         [InlineData("NotaAnchieta", "anchieta_nfse")]
         [InlineData("NotaBhIss", "BhIss_nfse")]
         [InlineData("NotaNotaLegal", "BhIss_nfse")]
