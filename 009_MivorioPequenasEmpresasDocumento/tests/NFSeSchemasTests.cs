@@ -140,6 +140,29 @@ namespace MivorioPequenasEmpresasDocumento.Tests
             MontarEnvio(Provedor(provedor), Nota());
         }
 
+        /// <summary>
+        /// O IssNet manda o cancelamento a um endereço fixo do provedor, então o pedido é montado
+        /// como o Cancelar o monta antes de chamar o serviço (assinado e validado aí).
+        /// </summary>
+        [Fact]
+        public void O_cancelamento_do_IssNet_passa_nos_schemas_com_o_pedido_nos_tipos_complexos()
+        {
+            var dados = new NFSECancelar { Numero = "77", TipoCancelamento = TipoCancelamento.ErroEmissao, Prestador = Nota().Prestador };
+            object[] parametros;
+            try
+            {
+                parametros = (object[])typeof(NotaEletronicaServico).GetMethod("GetWebMethodParamsCancelar", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(Provedor("NotaIssNet"), new object[] { dados });
+            }
+            catch (TargetInvocationException e)
+            {
+                throw e.InnerException;
+            }
+
+            var pedido = XmlUtils.GetXmlDocument((string)parametros.Single()).DocumentElement["Pedido", "http://www.issnetonline.com.br/webserviceabrasf/vsd/servico_cancelar_nfse_envio.xsd"];
+            Assert.Equal(new[] { "http://www.issnetonline.com.br/webserviceabrasf/vsd/tipos_complexos.xsd InfPedidoCancelamento", "http://www.w3.org/2000/09/xmldsig# Signature" },
+                pedido.ChildNodes.Cast<System.Xml.XmlNode>().Select(n => n.NamespaceURI + " " + n.LocalName));
+        }
+
         [Fact]
         public void Um_lote_sem_elemento_obrigatorio_e_recusado()
         {

@@ -1,8 +1,8 @@
 // Layout classes and enums that the code of this namespace uses, with the members it uses.
 namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IssNet.Resources.Class
 {
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/servico_consultar_nfse_resposta.xsd")]
-    [System.Xml.Serialization.XmlRoot(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/servico_consultar_nfse_resposta.xsd", IsNullable = false)]
+    [System.Xml.Serialization.XmlType(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/servico_cancelar_nfse_envio.xsd")]
+    [System.Xml.Serialization.XmlRoot(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/servico_cancelar_nfse_envio.xsd", IsNullable = false)]
     public partial class CancelarNfseEnvio
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IssNet.Resources.Class.tcPedidoCancelamento Pedido { get; set; }
@@ -12,8 +12,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IssNet.Resources.
     public partial class CancelarNfseEnvioPedido
     {
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/servico_consultar_nfse_resposta.xsd")]
-    [System.Xml.Serialization.XmlRoot(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/servico_consultar_nfse_resposta.xsd", IsNullable = false)]
+    [System.Xml.Serialization.XmlType(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/servico_consultar_lote_rps_envio.xsd")]
+    [System.Xml.Serialization.XmlRoot(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/servico_consultar_lote_rps_envio.xsd", IsNullable = false)]
     public partial class ConsultarLoteRpsEnvio
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IssNet.Resources.Class.tcIdentificacaoPrestador Prestador { get; set; }
@@ -29,15 +29,15 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IssNet.Resources.
     public partial class ConsultarNfseRespostaListaNfse
     {
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/servico_consultar_nfse_resposta.xsd")]
-    [System.Xml.Serialization.XmlRoot(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/servico_consultar_nfse_resposta.xsd", IsNullable = false)]
+    [System.Xml.Serialization.XmlType(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/servico_consultar_situacao_lote_rps_envio.xsd")]
+    [System.Xml.Serialization.XmlRoot(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/servico_consultar_situacao_lote_rps_envio.xsd", IsNullable = false)]
     public partial class ConsultarSituacaoLoteRpsEnvio
     {
         public string Protocolo { get; set; }
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IssNet.Resources.Class.tcIdentificacaoPrestador Prestador { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/servico_consultar_nfse_resposta.xsd")]
-    [System.Xml.Serialization.XmlRoot(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/servico_consultar_nfse_resposta.xsd", IsNullable = false)]
+    [System.Xml.Serialization.XmlType(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/servico_enviar_lote_rps_envio.xsd")]
+    [System.Xml.Serialization.XmlRoot(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/servico_enviar_lote_rps_envio.xsd", IsNullable = false)]
     public partial class EnviarLoteRpsEnvio
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IssNet.Resources.Class.tcLoteRps LoteRps { get; set; }
@@ -49,7 +49,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IssNet.Resources.
     public partial class EnviarLoteRpsEnvioLoteRps
     {
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/servico_consultar_nfse_resposta.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/tipos_complexos.xsd")]
     public enum ItemChoiceType
     {
         Cnpj,
@@ -64,13 +64,13 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IssNet.Resources.
         [System.Xml.Serialization.XmlAnyAttribute]
         public global::System.Xml.XmlAttribute[] AnyAttr { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/servico_consultar_nfse_resposta.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/tipos_complexos.xsd")]
     public partial class tcContato
     {
         public string Telefone { get; set; }
         public string Email { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/servico_consultar_nfse_resposta.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/tipos_complexos.xsd")]
     public partial class tcCpfCnpj
     {
         [System.Xml.Serialization.XmlElement("Cnpj", typeof(string))]
@@ -80,7 +80,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IssNet.Resources.
         [System.Xml.Serialization.XmlIgnore]
         public Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IssNet.Resources.Class.ItemChoiceType ItemElementName { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/servico_consultar_nfse_resposta.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/tipos_complexos.xsd")]
     public partial class tcDadosServico
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IssNet.Resources.Class.tcValores Valores { get; set; }
@@ -90,7 +90,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IssNet.Resources.
         public string Discriminacao { get; set; }
         public int MunicipioPrestacaoServico { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/servico_consultar_nfse_resposta.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/tipos_complexos.xsd")]
     public partial class tcDadosTomador
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IssNet.Resources.Class.tcIdentificacaoTomador IdentificacaoTomador { get; set; }
@@ -98,7 +98,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IssNet.Resources.
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IssNet.Resources.Class.tcEndereco Endereco { get; set; }
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IssNet.Resources.Class.tcContato Contato { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/servico_consultar_nfse_resposta.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/tipos_complexos.xsd")]
     public partial class tcEndereco
     {
         public string Endereco { get; set; }
@@ -108,7 +108,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IssNet.Resources.
         public int Cidade { get; set; }
         public string Estado { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/servico_consultar_nfse_resposta.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/tipos_complexos.xsd")]
     public partial class tcIdentificacaoNfse
     {
         public string Numero { get; set; }
@@ -116,26 +116,26 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IssNet.Resources.
         public string InscricaoMunicipal { get; set; }
         public int CodigoMunicipio { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/servico_consultar_nfse_resposta.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/tipos_complexos.xsd")]
     public partial class tcIdentificacaoPrestador
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IssNet.Resources.Class.tcCpfCnpj CpfCnpj { get; set; }
         public string InscricaoMunicipal { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/servico_consultar_nfse_resposta.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/tipos_complexos.xsd")]
     public partial class tcIdentificacaoRps
     {
         public string Numero { get; set; }
         public string Serie { get; set; }
         public int Tipo { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/servico_consultar_nfse_resposta.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/tipos_complexos.xsd")]
     public partial class tcIdentificacaoTomador
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IssNet.Resources.Class.tcCpfCnpj CpfCnpj { get; set; }
         public string InscricaoMunicipal { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/servico_consultar_nfse_resposta.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/tipos_complexos.xsd")]
     public partial class tcInfPedidoCancelamento
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IssNet.Resources.Class.tcIdentificacaoNfse IdentificacaoNfse { get; set; }
@@ -143,7 +143,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IssNet.Resources.
         [System.Xml.Serialization.XmlAttribute]
         public string id { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/servico_consultar_nfse_resposta.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/tipos_complexos.xsd")]
     public partial class tcInfRps
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IssNet.Resources.Class.tcIdentificacaoRps IdentificacaoRps { get; set; }
@@ -159,7 +159,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IssNet.Resources.
         [System.Xml.Serialization.XmlAttribute]
         public string id { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/servico_consultar_nfse_resposta.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/tipos_complexos.xsd")]
     public partial class tcLoteRps
     {
         public string NumeroLote { get; set; }
@@ -171,19 +171,19 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IssNet.Resources.
         public string id { get; set; }
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IssNet.Resources.Class.tcCpfCnpj CpfCnpj { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/servico_consultar_nfse_resposta.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/tipos_complexos.xsd")]
     public partial class tcPedidoCancelamento
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IssNet.Resources.Class.tcInfPedidoCancelamento InfPedidoCancelamento { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/servico_consultar_nfse_resposta.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/tipos_complexos.xsd")]
     public partial class tcRps
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IssNet.Resources.Class.tcInfRps InfRps { get; set; }
         [System.Xml.Serialization.XmlElement(Namespace = "http://www.w3.org/2000/09/xmldsig#")]
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IssNet.Resources.Class.SignatureType Signature { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/servico_consultar_nfse_resposta.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://www.issnetonline.com.br/webserviceabrasf/vsd/tipos_complexos.xsd")]
     public partial class tcValores
     {
         public decimal ValorServicos { get; set; }
