@@ -6,6 +6,7 @@ using System.Security.Cryptography.X509Certificates;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Abase.Resources.Class;
 using Mivorio.PequenasEmpresas.Utils;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Resources.Class;
+using Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Resources.Class.Xmldsig;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos.Properties;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Abstract;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Class;

@@ -1,6 +1,7 @@
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaThema.Resources.Class;
 
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Resources.Class;
+using Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Resources.Class.Xmldsig;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Resources.Class.Abstract;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Resources.Enums;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos.Properties;

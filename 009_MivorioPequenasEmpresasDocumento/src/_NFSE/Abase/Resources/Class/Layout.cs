@@ -67,7 +67,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Abase.Resources.C
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Abase.Resources.Class.tcLoteRps LoteRps { get; set; }
         [System.Xml.Serialization.XmlElement(Namespace = "http://www.w3.org/2000/09/xmldsig#")]
-        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Abase.Resources.Class.SignatureType Signature { get; set; }
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Resources.Class.Xmldsig.SignatureType Signature { get; set; }
     }
     [System.Xml.Serialization.XmlType(Namespace = "http://nfse.abase.com.br/nfse.xsd")]
     [System.Xml.Serialization.XmlRoot(Namespace = "http://nfse.abase.com.br/nfse.xsd", IsNullable = false)]
@@ -84,74 +84,6 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Abase.Resources.C
     [System.Xml.Serialization.XmlRoot(Namespace = "http://nfse.abase.com.br/nfse.xsd", IsNullable = false)]
     public partial class ListaMensagemRetorno
     {
-    }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.w3.org/2000/09/xmldsig#")]
-    [System.Xml.Serialization.XmlRoot("Signature", Namespace = "http://www.w3.org/2000/09/xmldsig#", IsNullable = false)]
-    public partial class SignatureType
-    {
-        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Abase.Resources.Class.SignedInfoType SignedInfo { get; set; }
-        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Abase.Resources.Class.SignatureValueType SignatureValue { get; set; }
-        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Abase.Resources.Class.KeyInfoType KeyInfo { get; set; }
-    }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.w3.org/2000/09/xmldsig#")]
-    public partial class SignedInfoType
-    {
-        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Abase.Resources.Class.CanonicalizationMethodType CanonicalizationMethod { get; set; }
-        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Abase.Resources.Class.SignatureMethodType SignatureMethod { get; set; }
-        [System.Xml.Serialization.XmlElement("Reference")]
-        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Abase.Resources.Class.ReferenceType[] Reference { get; set; }
-    }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.w3.org/2000/09/xmldsig#")]
-    public partial class CanonicalizationMethodType
-    {
-        [System.Xml.Serialization.XmlAttribute(DataType = "anyURI")]
-        public string Algorithm { get; set; }
-    }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.w3.org/2000/09/xmldsig#")]
-    public partial class SignatureMethodType
-    {
-        [System.Xml.Serialization.XmlAttribute(DataType = "anyURI")]
-        public string Algorithm { get; set; }
-    }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.w3.org/2000/09/xmldsig#")]
-    public partial class ReferenceType
-    {
-        [System.Xml.Serialization.XmlArrayItem("Transform", IsNullable = false)]
-        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Abase.Resources.Class.TransformType[] Transforms { get; set; }
-        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Abase.Resources.Class.DigestMethodType DigestMethod { get; set; }
-        [System.Xml.Serialization.XmlElement(DataType = "base64Binary")]
-        public byte[] DigestValue { get; set; }
-        [System.Xml.Serialization.XmlAttribute(DataType = "anyURI")]
-        public string URI { get; set; }
-    }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.w3.org/2000/09/xmldsig#")]
-    public partial class TransformType
-    {
-        [System.Xml.Serialization.XmlAttribute(DataType = "anyURI")]
-        public string Algorithm { get; set; }
-    }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.w3.org/2000/09/xmldsig#")]
-    public partial class DigestMethodType
-    {
-        [System.Xml.Serialization.XmlAttribute(DataType = "anyURI")]
-        public string Algorithm { get; set; }
-    }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.w3.org/2000/09/xmldsig#")]
-    public partial class SignatureValueType
-    {
-        [System.Xml.Serialization.XmlText(DataType = "base64Binary")]
-        public byte[] Value { get; set; }
-    }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.w3.org/2000/09/xmldsig#")]
-    public partial class KeyInfoType
-    {
-        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Abase.Resources.Class.X509DataType X509Data { get; set; }
-    }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.w3.org/2000/09/xmldsig#")]
-    public partial class X509DataType
-    {
-        [System.Xml.Serialization.XmlElement(DataType = "base64Binary")]
-        public byte[] X509Certificate { get; set; }
     }
     [System.Xml.Serialization.XmlType(Namespace = "http://nfse.abase.com.br/nfse.xsd")]
     public partial class tcCompNfse
@@ -203,7 +135,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Abase.Resources.C
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Abase.Resources.Class.tcInfDeclaracaoPrestacaoServico InfDeclaracaoPrestacaoServico { get; set; }
         [System.Xml.Serialization.XmlElement(Namespace = "http://www.w3.org/2000/09/xmldsig#")]
-        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Abase.Resources.Class.SignatureType Signature { get; set; }
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Resources.Class.Xmldsig.SignatureType Signature { get; set; }
     }
     [System.Xml.Serialization.XmlType(Namespace = "http://nfse.abase.com.br/nfse.xsd")]
     public partial class tcDeclaracaoPrestacaoServicoInfDeclaracaoPrestacaoServico
@@ -302,7 +234,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Abase.Resources.C
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Abase.Resources.Class.tcInfPedidoCancelamento InfPedidoCancelamento { get; set; }
         [System.Xml.Serialization.XmlElement(Namespace = "http://www.w3.org/2000/09/xmldsig#")]
-        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Abase.Resources.Class.SignatureType Signature { get; set; }
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Resources.Class.Xmldsig.SignatureType Signature { get; set; }
     }
     [System.Xml.Serialization.XmlType(Namespace = "http://nfse.abase.com.br/nfse.xsd")]
     public partial class tcValoresDeclaracaoServico
