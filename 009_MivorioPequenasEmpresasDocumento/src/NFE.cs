@@ -32,20 +32,21 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos
         #region .: WebServices :.
         /// <summary>
         /// Sets the SOAP header on the generated proxy through reflection. The proxy must expose a
-        /// property named nfeCabecMsg whose type has cUF and versaoDados string properties,
+        /// property named nfeCabecMsgValue (the importer's name for the nfeCabecMsg header) whose
+        /// type has cUF and versaoDados string properties,
         /// otherwise GetProperty returns null and the call throws.
         /// </summary>
         private IWebService GetWebService(Wsdl wsdl)
         {
             var webService = new WebService(wsdl.Url, wsdl.ServiceName, Certificado);
-            var nfeCabecMsg = Activator.CreateInstance(webService.WebServiceInstance.GetType().GetProperty("nfeCabecMsg").PropertyType);
+            var nfeCabecMsg = Activator.CreateInstance(webService.WebServiceInstance.GetType().GetProperty("nfeCabecMsgValue").PropertyType);
             // cUF receives the integer value of da as text, so the enum values must equal the
             // codes the service expects.
             nfeCabecMsg.GetType().GetProperty("cUF").SetValue(nfeCabecMsg, ((Int32)da).ToString(), null);
             // versaoDados carries VERSAO_LAYOUT "6.00". Changing the constant changes the header
             // of every NF-e request.
             nfeCabecMsg.GetType().GetProperty("versaoDados").SetValue(nfeCabecMsg, VERSAO_LAYOUT, null);
-            webService.WebServiceInstance.GetType().GetProperty("nfeCabecMsg").SetValue(webService.WebServiceInstance, nfeCabecMsg, null);
+            webService.WebServiceInstance.GetType().GetProperty("nfeCabecMsgValue").SetValue(webService.WebServiceInstance, nfeCabecMsg, null);
             return webService;
         }
         #endregion

@@ -18,16 +18,20 @@ namespace MivorioPequenasEmpresasDocumento.Tests
     /// <summary>Certificado A1 autoassinado, feito uma vez por execução, para assinar os documentos.</summary>
     internal static class CertificadoTeste
     {
-        private static readonly Lazy<X509Certificate2> certificado = new Lazy<X509Certificate2>(Criar);
+        private static readonly Lazy<X509Certificate2> certificado = new Lazy<X509Certificate2>(() => Criar(false));
 
         public static X509Certificate2 Certificado => certificado.Value;
 
-        private static X509Certificate2 Criar()
+        /// <summary>Um A1 malformado: a chave privada não é a da chave pública do certificado, e a assinatura não confere.</summary>
+        public static X509Certificate2 ComChaveTrocada() => Criar(true);
+
+        private static X509Certificate2 Criar(bool chaveTrocada)
         {
             var random = new SecureRandom();
             var geradorChaves = new RsaKeyPairGenerator();
             geradorChaves.Init(new KeyGenerationParameters(random, 2048));
             var chaves = geradorChaves.GenerateKeyPair();
+            var chavePrivada = chaveTrocada ? geradorChaves.GenerateKeyPair().Private : chaves.Private;
 
             var nome = new X509Name("CN=EMPRESA TESTE LTDA:11222333000181, O=Teste, C=BR");
             var gerador = new X509V3CertificateGenerator();
@@ -40,7 +44,7 @@ namespace MivorioPequenasEmpresasDocumento.Tests
             var bc = gerador.Generate(new Asn1SignatureFactory("SHA256WITHRSA", chaves.Private, random));
 
             var store = new Pkcs12StoreBuilder().Build();
-            store.SetKeyEntry("teste", new AsymmetricKeyEntry(chaves.Private), new[] { new X509CertificateEntry(bc) });
+            store.SetKeyEntry("teste", new AsymmetricKeyEntry(chavePrivada), new[] { new X509CertificateEntry(bc) });
             using (var pfx = new MemoryStream())
             {
                 store.Save(pfx, "1234".ToCharArray(), random);

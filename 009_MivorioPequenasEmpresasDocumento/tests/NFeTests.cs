@@ -1,13 +1,18 @@
 using System;
 using System.Collections.Generic;
 using System.Linq;
+using System.Security.Cryptography.X509Certificates;
 using System.Security.Cryptography.Xml;
 using System.Xml;
+using System.Xml.Linq;
+using Mivorio.PequenasEmpresas.DocumentosEletronicos;
+using Mivorio.PequenasEmpresas.DocumentosEletronicos.Properties;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._NFE.Resources.Class;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._NFE.Resources.Enums;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Class;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Enums;
 using Mivorio.PequenasEmpresas.Utils.Resources.Enums;
+using SefazNfeAutorizacaoApi;
 using Xunit;
 
 namespace MivorioPequenasEmpresasDocumento.Tests
@@ -37,6 +42,7 @@ namespace MivorioPequenasEmpresasDocumento.Tests
                     FormatoImpressao = (FormatoImpressao)1,
                     TipoEmissao = (TipoEmissao)1,
                     FinalidadeEmissao = (FinalidadeEmissao)1,
+                    ConsumidorFinal = ConsumidorFinal.Nao,
                     PresencaComprador = (PresencaComprador)1,
                     ProcessoEmissao = (ProcessoEmissao)0,
                     VersaoProcesso = "1.0"
@@ -82,13 +88,14 @@ namespace MivorioPequenasEmpresasDocumento.Tests
 
             Assert.Equal("enviNFe", documento.DocumentElement.LocalName);
             var infNFe = (XmlElement)documento.SelectSingleNode("/n:enviNFe/n:NFe/n:infNFe", ns);
-            // cUF 42, AAMM 2403, CNPJ, modelo 55, série 001, número 000001234 (duas vezes, como cNF) e o dígito.
+            // cUF 42, AAMM 2403, CNPJ, modelo 55, série 001, número 000001234, tpEmis 1, cNF 00001234 e o dígito.
             var chave = infNFe.GetAttribute("Id").Substring(3);
             Assert.Equal(44, chave.Length);
-            Assert.StartsWith("42240311222333000181550010000012340000012", chave);
+            Assert.StartsWith("42240311222333000181550010000012341000012", chave);
             Assert.Equal(chave.Substring(43), documento.SelectSingleNode("//n:ide/n:cDV", ns).InnerText);
             Assert.Equal("42", documento.SelectSingleNode("//n:ide/n:cUF", ns).InnerText);
             Assert.Equal("2", documento.SelectSingleNode("//n:ide/n:tpAmb", ns).InnerText);
+            Assert.Equal("0", documento.SelectSingleNode("//n:ide/n:indFinal", ns).InnerText);
             Assert.Equal("11222333000181", documento.SelectSingleNode("//n:emit/n:CNPJ", ns).InnerText);
             Assert.Equal("12345678909", documento.SelectSingleNode("//n:dest/n:CPF", ns).InnerText);
             Assert.Equal("SC", documento.SelectSingleNode("//n:enderEmit/n:UF", ns).InnerText);
@@ -115,6 +122,61 @@ namespace MivorioPequenasEmpresasDocumento.Tests
             var signedXml = new SignedXml(documento);
             signedXml.LoadXml((XmlElement)documento.SelectSingleNode("//ds:Signature", ns));
             Assert.False(signedXml.CheckSignature(CertificadoTeste.Certificado, true));
+        }
+
+        [Fact]
+        public void O_emitente_pessoa_fisica_vai_com_o_CPF_de_11_digitos_e_a_chave_com_14()
+        {
+            var nota = Nota();
+            nota.Emitente.CNPJCPF = "52998224725";
+            var documento = Montar(nota);
+            var ns = new XmlNamespaceManager(documento.NameTable);
+            ns.AddNamespace("n", Nfe);
+
+            Assert.Equal("52998224725", documento.SelectSingleNode("//n:emit/n:CPF", ns).InnerText);
+            Assert.Equal("00052998224725", ((XmlElement)documento.SelectSingleNode("//n:infNFe", ns)).GetAttribute("Id").Substring(9, 14));
+        }
+
+        private static NFE Cliente(SefazNfeAutorizacaoApiServer servidor, X509Certificate2 certificado)
+        {
+            Settings.Default["Mivorio_PequenasEmpresas_DocumentosEletronicos_NFe_SvrsHomologacao"] = servidor.BaseUrl.TrimEnd('/');
+            return new NFE(certificado, Ambiente.Homologacao, UnidadeFederativa.SC);
+        }
+
+        [Fact]
+        public void Transmite_a_NFe_e_le_a_autorizacao_com_a_chave_e_o_protocolo()
+        {
+            using (var servidor = new SefazNfeAutorizacaoApiServer())
+            {
+                var nota = Nota();
+                nota.Identificacao.Numero = 5678;
+                var retorno = Cliente(servidor, CertificadoTeste.Certificado).Transmitir(nota);
+
+                Assert.Empty(retorno.Mensagens);
+                var resposta = XDocument.Parse(retorno.Xmls[3]);
+                var infProt = resposta.Descendants(XName.Get("infProt", Nfe)).Single();
+                string Valor(XContainer e, string nome) => e.Descendants(XName.Get(nome, Nfe)).First().Value;
+                Assert.Equal("100", Valor(infProt, "cStat"));
+                Assert.Matches("^[0-9]{15}$", Valor(infProt, "nProt"));
+
+                // A chave autorizada é a do Id enviado, com tpEmis e cNF da ide nas posições 35 e 36 a 43.
+                var enviado = XDocument.Parse(servidor.Recebidos.Single());
+                var chave = Valor(infProt, "chNFe");
+                Assert.Equal("NFe" + chave, enviado.Descendants(XName.Get("infNFe", Nfe)).Single().Attribute("Id").Value);
+                Assert.Equal(Valor(enviado, "tpEmis") + Valor(enviado, "cNF"), chave.Substring(34, 9));
+            }
+        }
+
+        [Fact]
+        public void Uma_NFe_com_a_assinatura_que_nao_confere_e_recusada_com_o_motivo()
+        {
+            using (var servidor = new SefazNfeAutorizacaoApiServer())
+            {
+                var retorno = Cliente(servidor, CertificadoTeste.ComChaveTrocada()).Transmitir(Nota());
+
+                Assert.Equal(new[] { "297 - Rejeição: Assinatura difere do calculado" }, retorno.Mensagens);
+                Assert.DoesNotContain("protNFe", retorno.Xmls[3]);
+            }
         }
 
         [Theory]

@@ -26,5 +26,11 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos.Properties
         [DefaultSettingValue("https://mdfe-homologacao.svrs.rs.gov.br")]
         public string Mivorio_PequenasEmpresas_DocumentosEletronicos_MDFe_SvrsHomologacao
             => (string)this[nameof(Mivorio_PequenasEmpresas_DocumentosEletronicos_MDFe_SvrsHomologacao)];
+
+        /// <summary>Endereço (esquema e servidor) do serviço de autorização de homologação da NF-e da SVRS.</summary>
+        [ApplicationScopedSetting]
+        [DefaultSettingValue("https://nfe-homologacao.svrs.rs.gov.br")]
+        public string Mivorio_PequenasEmpresas_DocumentosEletronicos_NFe_SvrsHomologacao
+            => (string)this[nameof(Mivorio_PequenasEmpresas_DocumentosEletronicos_NFe_SvrsHomologacao)];
     }
 }

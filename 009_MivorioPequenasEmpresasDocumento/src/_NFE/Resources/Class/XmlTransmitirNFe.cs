@@ -178,7 +178,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFE.Resources.Class
                                                                   ide.Modelo,
                                                                   ide.Serie.ToString().SetZerosEsquerda(3),
                                                                   ide.Numero.ToString().SetZerosEsquerda(9),
-                                                                  ide.Numero.ToString().SetZerosEsquerda(9));
+                                                                  (int)ide.TipoEmissao + ide.Numero.ToString().SetZerosEsquerda(8));
 
             // Retorna o valor da chave de acesso composta.
             return chave + GetDigitoVerificadorChave(chave);
@@ -258,7 +258,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFE.Resources.Class
                 cDV = digitoChave,
                 tpAmb = (TAmb)(ambiente == Ambiente.Producao ? TAmb.Item1 : TAmb.Item2),
                 finNFe = ReflectionUtils.GetEnumMemberWithMember<TFinNFe>((int)identificacao.FinalidadeEmissao),
-                indFinal = ReflectionUtils.GetEnumMemberWithMember<TNFeInfNFeIdeIndFinal>((int)identificacao.FinalidadeEmissao),
+                indFinal = ReflectionUtils.GetEnumMemberWithMember<TNFeInfNFeIdeIndFinal>((int)identificacao.ConsumidorFinal),
                 indPres = ReflectionUtils.GetEnumMemberWithMember<TNFeInfNFeIdeIndPres>((int)identificacao.PresencaComprador),
                 procEmi = ReflectionUtils.GetEnumMemberWithMember<TProcEmi>((int)identificacao.ProcessoEmissao),
                 verProc = identificacao.VersaoProcesso,
@@ -280,13 +280,12 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFE.Resources.Class
         {
             regimeTributario = emitente.RegimeTributario;
             // The emitter is tagged as CNPJ when the document has more than 11 characters, and as
-            // CPF otherwise, so an 11-digit value becomes CPF. The value itself is left-padded
-            // with zeros to 14 characters in either case, the same padding used when building the
-            // access key.
+            // CPF otherwise, so an 11-digit value becomes CPF. The value is left-padded with zeros
+            // to 14 characters for a CNPJ and to 11 for a CPF.
             return new TNFeInfNFeEmit
             {
                 ItemElementName = emitente.CNPJCPF.Length > 11 ? ItemChoiceType2.CNPJ : ItemChoiceType2.CPF,
-                Item = emitente.CNPJCPF.SetZerosEsquerda(14),
+                Item = emitente.CNPJCPF.SetZerosEsquerda(emitente.CNPJCPF.Length > 11 ? 14 : 11),
                 xNome = emitente.NomeRazaoSocial,
                 xFant = emitente.NomeFantasia,
                 enderEmit = GetEnderecoEmitente(emitente.EnderecoEmitente),

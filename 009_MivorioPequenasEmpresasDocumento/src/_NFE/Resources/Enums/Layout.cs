@@ -50,8 +50,10 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFE.Resources.Enums
     public partial class Condicao
     {
     }
-    public partial class ConsumidorFinal
+    public enum ConsumidorFinal
     {
+        Nao = 0,
+        Sim = 1,
     }
     public partial class Cor
     {

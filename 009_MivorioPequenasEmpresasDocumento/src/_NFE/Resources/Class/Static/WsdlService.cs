@@ -2,6 +2,7 @@ using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Class;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Enums;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._NFE.Resources.Enums;
 using Mivorio.PequenasEmpresas.Utils.Resources.Enums;
+using Mivorio.PequenasEmpresas.DocumentosEletronicos.Properties;
 
 namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFE.Resources.Class.Static
 {
@@ -715,7 +716,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFE.Resources.Class.St
                     case TipoOperacao.NFeAutorizacao:
                         retorno.Url = ambiente == Ambiente.Producao
                             ? "https://nfe.svrs.rs.gov.br/ws/NfeAutorizacao/NFeAutorizacao.asmx?wsdl"
-                            : "https://nfe-homologacao.svrs.rs.gov.br/ws/NfeAutorizacao/NFeAutorizacao.asmx?wsdl";
+                            : Settings.Default.Mivorio_PequenasEmpresas_DocumentosEletronicos_NFe_SvrsHomologacao + "/ws/NfeAutorizacao/NFeAutorizacao.asmx?wsdl";
                         break;
                     case TipoOperacao.NFeRetAutorizacao:
                         retorno.Url = ambiente == Ambiente.Producao
