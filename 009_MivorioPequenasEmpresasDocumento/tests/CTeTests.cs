@@ -8,6 +8,7 @@ using Mivorio.PequenasEmpresas.DocumentosEletronicos.Properties;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Class;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Enums;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class;
+using Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Coletas;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Envolvidos;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Eventos;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Imposto;
@@ -102,6 +103,31 @@ namespace MivorioPequenasEmpresasDocumento.Tests
                 var signedXml = new SignedXml(documento);
                 signedXml.LoadXml((XmlElement)documento.GetElementsByTagName("Signature", SignedXml.XmlDsigNamespaceUrl)[0]);
                 Assert.True(signedXml.CheckSignature(CertificadoTeste.Certificado, true));
+            }
+        }
+
+        [Fact]
+        public void Um_CTe_com_fatura_ordem_de_coleta_e_veiculo_de_terceiro_leva_os_tres_blocos()
+        {
+            using (var servidor = new SefazCteApiServer())
+            {
+                var conhecimento = Conhecimento();
+                var florianopolis = new MunicipioUF { Codigo = 4205407, Nome = "Florianopolis", UF = UnidadeFederativa.SC };
+                conhecimento.CteNormal.InformacoesCobranca = new InformacoesCobranca { InformacoesFatura = new InformacoesFatura { NumeroFatura = "F77", ValorOriginal = 350m, ValorLiquido = 350m } };
+                var rodoviario = conhecimento.CteNormal.InformacoesModal.ModalRodoviario;
+                rodoviario.OrdensColeta = new List<OrdensColeta> { new OrdensColeta { Serie = "1", NumeroOrdem = 55, DataEmissao = new DateTime(2024, 5, 9),
+                    EmissorOrdemColeta = new EmissorOrdemColeta { CNPJCPF = "12345678000195", IE = "250000001", CodigoInterno = 3, Municipio = florianopolis } } };
+                rodoviario.Veiculos = new List<Veiculos> { new Veiculos { CodigoInterno = 1, RENAVAM = "123456789", Placa = "ABC1234", Tara = 8000, CapacidadeKG = 20000, CapacidadeM3 = 60,
+                    TipoPropriedade = (TipoPropriedade)1, UF = UnidadeFederativa.SC,
+                    Proprietario = new InformacoesProprietario { CNPJCPF = "12345678909", NomeRazaoSocial = "AGREGADO", RNTRC = "87654321", IE = "ISENTO", Municipio = florianopolis } } };
+
+                Assert.Single(Cliente(servidor).TransmitirConhecimento(conhecimento).Protocolos);
+
+                var recebido = System.Xml.Linq.XDocument.Parse(servidor.Recebidos.First());
+                System.Xml.Linq.XNamespace c = Cte;
+                Assert.Equal("F77", recebido.Descendants(c + "fat").Single().Element(c + "nFat").Value);
+                Assert.Equal("12345678000195", recebido.Descendants(c + "emiOcc").Single().Element(c + "CNPJ").Value);
+                Assert.Equal("12345678909", recebido.Descendants(c + "prop").Single().Element(c + "CPF").Value);
             }
         }
 

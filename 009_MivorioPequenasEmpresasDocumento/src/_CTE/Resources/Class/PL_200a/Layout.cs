@@ -493,7 +493,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.PL
     [XmlType(Namespace = "http://www.portalfiscal.inf.br/cte")]
     public partial class TCTeInfCteInfCTeNormCobr
     {
-        public TCTeInfCteInfCTeNormCobrFat fat { get; set; }
+        public TCTeInfCteInfCTeNormCobrFat fat { get; set; } = new TCTeInfCteInfCTeNormCobrFat();
         [XmlElement("dup")] public TCTeInfCteInfCTeNormCobrDup[] dup { get; set; }
     }
     [XmlType(Namespace = "http://www.portalfiscal.inf.br/cte")]
@@ -574,7 +574,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.PL
         public string serie { get; set; }
         public string nOcc { get; set; }
         public string dEmi { get; set; }
-        public rodoOccEmiOcc emiOcc { get; set; }
+        public rodoOccEmiOcc emiOcc { get; set; } = new rodoOccEmiOcc();
     }
     [XmlType(Namespace = "http://www.portalfiscal.inf.br/cte")]
     public partial class rodoOccEmiOcc
@@ -607,7 +607,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.PL
         public rodoVeicTpRod tpRod { get; set; }
         public rodoVeicTpCar tpCar { get; set; }
         public TUf UF { get; set; }
-        public rodoVeicProp prop { get; set; }
+        public rodoVeicProp prop { get; set; } = new rodoVeicProp();
     }
     [XmlType(Namespace = "http://www.portalfiscal.inf.br/cte")]
     public partial class rodoVeicProp
