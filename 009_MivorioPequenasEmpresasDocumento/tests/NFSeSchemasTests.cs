@@ -163,6 +163,28 @@ namespace MivorioPequenasEmpresasDocumento.Tests
                 pedido.ChildNodes.Cast<System.Xml.XmlNode>().Select(n => n.NamespaceURI + " " + n.LocalName));
         }
 
+        /// <summary>Juazeiro do Norte manda a alíquota em percentual com uma casa, achada pelo prefixo p1 dos tipos.</summary>
+        [Fact]
+        public void O_lote_de_Juazeiro_do_Norte_leva_a_aliquota_em_percentual()
+        {
+            var cultura = System.Globalization.CultureInfo.CurrentCulture;
+            System.Globalization.CultureInfo.CurrentCulture = new System.Globalization.CultureInfo("pt-BR");
+            try
+            {
+                var provedor = Provedor("NotaJuazeiroNorte");
+                var nota = Nota();
+                nota.Servicos.Add(nota.Servico);
+                MontarEnvio(provedor, nota);
+                var xml = (string)typeof(NotaEletronicaServico).GetProperty("Xml", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(provedor);
+
+                Assert.Contains("<p1:Aliquota>2.0</p1:Aliquota>", xml);
+            }
+            finally
+            {
+                System.Globalization.CultureInfo.CurrentCulture = cultura;
+            }
+        }
+
         [Fact]
         public void Um_lote_sem_elemento_obrigatorio_e_recusado()
         {

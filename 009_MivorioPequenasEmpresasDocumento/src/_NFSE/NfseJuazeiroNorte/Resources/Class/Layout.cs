@@ -1,8 +1,8 @@
 // Layout classes and enums that the code of this namespace uses, with the members it uses.
 namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJuazeiroNorte.Resources.Class
 {
-    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/cabecalho_v1.xsd")]
-    [System.Xml.Serialization.XmlRoot(Namespace = "http://ws.speedgov.com.br/cabecalho_v1.xsd", IsNullable = false)]
+    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/cancelar_nfse_envio_v1.xsd")]
+    [System.Xml.Serialization.XmlRoot(Namespace = "http://ws.speedgov.com.br/cancelar_nfse_envio_v1.xsd", IsNullable = false)]
     public partial class CancelarNfseEnvio
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJuazeiroNorte.Resources.Class.tcPedidoCancelamento Pedido { get; set; }
@@ -18,8 +18,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJuazeiroNorte
     {
         public object Item { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/cabecalho_v1.xsd")]
-    [System.Xml.Serialization.XmlRoot(Namespace = "http://ws.speedgov.com.br/cabecalho_v1.xsd", IsNullable = false)]
+    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/consultar_lote_rps_envio_v1.xsd")]
+    [System.Xml.Serialization.XmlRoot(Namespace = "http://ws.speedgov.com.br/consultar_lote_rps_envio_v1.xsd", IsNullable = false)]
     public partial class ConsultarLoteRpsEnvio
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJuazeiroNorte.Resources.Class.tcIdentificacaoPrestador Prestador { get; set; }
@@ -30,8 +30,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJuazeiroNorte
     public partial class ConsultarLoteRpsRespostaListaNfse
     {
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/cabecalho_v1.xsd")]
-    [System.Xml.Serialization.XmlRoot(Namespace = "http://ws.speedgov.com.br/cabecalho_v1.xsd", IsNullable = false)]
+    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/enviar_lote_rps_envio_v1.xsd")]
+    [System.Xml.Serialization.XmlRoot(Namespace = "http://ws.speedgov.com.br/enviar_lote_rps_envio_v1.xsd", IsNullable = false)]
     public partial class EnviarLoteRpsEnvio
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJuazeiroNorte.Resources.Class.tcLoteRps LoteRps { get; set; }
@@ -54,7 +54,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJuazeiroNorte
     public partial class EnviarLoteRpsRespostaItems
     {
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/cabecalho_v1.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/tipos_v1.xsd")]
     public enum ItemChoiceType
     {
         cnpj,
@@ -69,21 +69,21 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJuazeiroNorte
         [System.Xml.Serialization.XmlAnyAttribute]
         public global::System.Xml.XmlAttribute[] AnyAttr { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/cabecalho_v1.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/tipos_v1.xsd")]
     public partial class tcCancelamentoNfse
     {
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/cabecalho_v1.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/tipos_v1.xsd")]
     public partial class tcConfirmacaoCancelamento
     {
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/cabecalho_v1.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/tipos_v1.xsd")]
     public partial class tcContato
     {
         public string Telefone { get; set; }
         public string Email { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/cabecalho_v1.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/tipos_v1.xsd")]
     public partial class tcCpfCnpj
     {
         [System.Xml.Serialization.XmlIgnore]
@@ -93,7 +93,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJuazeiroNorte
         [System.Xml.Serialization.XmlChoiceIdentifier("ItemElementName")]
         public object Item { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/cabecalho_v1.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/tipos_v1.xsd")]
     public partial class tcDadosServico
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJuazeiroNorte.Resources.Class.tcValores Valores { get; set; }
@@ -103,7 +103,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJuazeiroNorte
         public string Discriminacao { get; set; }
         public int CodigoMunicipio { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/cabecalho_v1.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/tipos_v1.xsd")]
     public partial class tcDadosTomador
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJuazeiroNorte.Resources.Class.tcIdentificacaoTomador IdentificacaoTomador { get; set; }
@@ -111,7 +111,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJuazeiroNorte
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJuazeiroNorte.Resources.Class.tcEndereco Endereco { get; set; }
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJuazeiroNorte.Resources.Class.tcContato Contato { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/cabecalho_v1.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/tipos_v1.xsd")]
     public partial class tcEndereco
     {
         public string Endereco { get; set; }
@@ -122,7 +122,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJuazeiroNorte
         public string Uf { get; set; }
         public int Cep { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/cabecalho_v1.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/tipos_v1.xsd")]
     public partial class tcIdentificacaoNfse
     {
         public string Numero { get; set; }
@@ -130,26 +130,26 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJuazeiroNorte
         public string InscricaoMunicipal { get; set; }
         public int CodigoMunicipio { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/cabecalho_v1.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/tipos_v1.xsd")]
     public partial class tcIdentificacaoPrestador
     {
         public string Cnpj { get; set; }
         public string InscricaoMunicipal { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/cabecalho_v1.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/tipos_v1.xsd")]
     public partial class tcIdentificacaoRps
     {
         public string Numero { get; set; }
         public string Serie { get; set; }
         public int Tipo { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/cabecalho_v1.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/tipos_v1.xsd")]
     public partial class tcIdentificacaoTomador
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJuazeiroNorte.Resources.Class.tcCpfCnpj CpfCnpj { get; set; }
         public string InscricaoMunicipal { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/cabecalho_v1.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/tipos_v1.xsd")]
     public partial class tcInfPedidoCancelamento
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJuazeiroNorte.Resources.Class.tcIdentificacaoNfse IdentificacaoNfse { get; set; }
@@ -157,7 +157,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJuazeiroNorte
         [System.Xml.Serialization.XmlAttribute]
         public string Id { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/cabecalho_v1.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/tipos_v1.xsd")]
     public partial class tcInfRps
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJuazeiroNorte.Resources.Class.tcIdentificacaoRps IdentificacaoRps { get; set; }
@@ -173,7 +173,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJuazeiroNorte
         [System.Xml.Serialization.XmlAttribute]
         public string Id { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/cabecalho_v1.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/tipos_v1.xsd")]
     public partial class tcLoteRps
     {
         public string NumeroLote { get; set; }
@@ -185,19 +185,19 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJuazeiroNorte
         [System.Xml.Serialization.XmlAttribute]
         public string Id { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/cabecalho_v1.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/tipos_v1.xsd")]
     public partial class tcPedidoCancelamento
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJuazeiroNorte.Resources.Class.tcInfPedidoCancelamento InfPedidoCancelamento { get; set; }
         [System.Xml.Serialization.XmlElement(Namespace = "http://www.w3.org/2000/09/xmldsig#")]
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJuazeiroNorte.Resources.Class.SignatureType Signature { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/cabecalho_v1.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/tipos_v1.xsd")]
     public partial class tcRps
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJuazeiroNorte.Resources.Class.tcInfRps InfRps { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/cabecalho_v1.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://ws.speedgov.com.br/tipos_v1.xsd")]
     public partial class tcValores
     {
         public decimal ValorServicos { get; set; }
