@@ -68,14 +68,16 @@ Public Class Conexao
     End Sub
 
     ''' <summary>
-    ''' Finds the form class of this library whose name is Ds_Nome_Formulario and shows it, as an
-    ''' MDI child when the host's main form is an MDI container.
+    ''' Finds the form class of this library, or else of the host (in frm_Pai_Principal's assembly
+    ''' and namespace), whose name is Ds_Nome_Formulario and shows it, as an MDI child when the
+    ''' host's main form is an MDI container.
     ''' </summary>
     Private Sub Abrir_Tela(Ds_Nome_Formulario As String)
         If String.IsNullOrWhiteSpace(Ds_Nome_Formulario) Then Exit Sub
 
-        Dim Tipo As Type = GetType(Conexao).Assembly.GetTypes().FirstOrDefault(
-            Function(t) GetType(Form).IsAssignableFrom(t) AndAlso Not t.IsAbstract AndAlso
+        Dim Tipo_Principal As Type = frm_Pai_Principal?.GetType().Assembly.GetType(frm_Pai_Principal.GetType().Namespace & "." & Ds_Nome_Formulario, False, True)
+        Dim Tipo As Type = GetType(Conexao).Assembly.GetTypes().Append(Tipo_Principal).FirstOrDefault(
+            Function(t) t IsNot Nothing AndAlso GetType(Form).IsAssignableFrom(t) AndAlso Not t.IsAbstract AndAlso
                         String.Equals(t.Name, Ds_Nome_Formulario, StringComparison.OrdinalIgnoreCase))
         If Tipo Is Nothing Then Exit Sub
 
