@@ -44,8 +44,7 @@ Partial Public Class boleto
             ' Lengths must total 47 to fill the mask: 10 (3+1+5+1), 11, 11, 1 and 14 (4 factor
             ' digits plus Valor, which must already be 10 digits).
             Fat = campo1 & campo2 & campo3 & B & G
-            Dim LDmask As New System.ComponentModel.MaskedTextProvider("00000.00000 00000.000000 00000.000000 K 00000000000000") 'Formatando Linha Digitável
-            ' K accepts any character.
+            Dim LDmask As New System.ComponentModel.MaskedTextProvider(Alfa_Linha_Digitavel_BB) 'Formatando Linha Digitável
             Dim R As Boolean = LDmask.Set(Fat)
             Fat = LDmask.ToString
             Return Fat

@@ -104,7 +104,7 @@ Partial Public Class boleto
             ' The mask has 47 alphanumeric slots laid out as 10+11+11+1+14. These are Campo1
             ' (3+1+5+DV), Campo2 and Campo3 (10+DV each), Campo4 (1) and Campo5 (4-digit factor
             ' plus 10-digit value).
-            Dim sMaskedTextProvider As New ComponentModel.MaskedTextProvider("aaaaa.aaaaa aaaaa.aaaaaa aaaaa.aaaaaa a aaaaaaaaaaaaaa")
+            Dim sMaskedTextProvider As New ComponentModel.MaskedTextProvider(Alfa_Linha_Digitavel_BB)
             ' Set returns False and does not apply text that is longer than the mask or holds a
             ' non-alphanumeric character. Its return value is not read here.
             sMaskedTextProvider.Set(Linha_Digitavel)
@@ -187,7 +187,7 @@ Partial Public Class boleto
             Campo5 = Campo5 & Valor
 
             Linha_Digitavel = Campo1 & Campo2 & Campo3 & Campo4 & Campo5
-            Dim sMaskedTextProvider As New ComponentModel.MaskedTextProvider("aaaaa.aaaaa aaaaa.aaaaaa aaaaa.aaaaaa a aaaaaaaaaaaaaa")
+            Dim sMaskedTextProvider As New ComponentModel.MaskedTextProvider(Alfa_Linha_Digitavel_BB)
             sMaskedTextProvider.Set(Linha_Digitavel)
             Linha_Digitavel = sMaskedTextProvider.ToString()
 
@@ -253,7 +253,7 @@ Partial Public Class boleto
             Campo5 = Campo5 & Valor
 
             Linha_Digitavel = Campo1 & Campo2 & Campo3 & Campo4 & Campo5
-            Dim sMaskedTextProvider As New ComponentModel.MaskedTextProvider("aaaaa.aaaaa aaaaa.aaaaaa aaaaa.aaaaaa a aaaaaaaaaaaaaa")
+            Dim sMaskedTextProvider As New ComponentModel.MaskedTextProvider(Alfa_Linha_Digitavel_BB)
             sMaskedTextProvider.Set(Linha_Digitavel)
             Linha_Digitavel = sMaskedTextProvider.ToString()
 
@@ -319,7 +319,7 @@ Partial Public Class boleto
             Campo5 = Valor
 
             Linha_Digitavel = Campo1 & Campo2 & Campo3 & Campo4 & Campo5
-            Dim sMaskedTextProvider As New ComponentModel.MaskedTextProvider("aaaaa.aaaaa aaaaa.aaaaaa aaaaa.aaaaaa a aaaaaaaaaaaaaa")
+            Dim sMaskedTextProvider As New ComponentModel.MaskedTextProvider(Alfa_Linha_Digitavel_BB)
             sMaskedTextProvider.Set(Linha_Digitavel)
             Linha_Digitavel = sMaskedTextProvider.ToString()
 
@@ -391,7 +391,7 @@ Partial Public Class boleto
 
 
             Linha_Digitavel = Campo1 & Campo2 & Campo3 & Campo4 & Campo5
-            Dim sMaskedTextProvider As New ComponentModel.MaskedTextProvider("aaaaa.aaaaa aaaaa.aaaaaa aaaaa.aaaaaa a aaaaaaaaaaaaaa")
+            Dim sMaskedTextProvider As New ComponentModel.MaskedTextProvider(Alfa_Linha_Digitavel_BB)
             sMaskedTextProvider.Set(Linha_Digitavel)
             Linha_Digitavel = sMaskedTextProvider.ToString()
 
