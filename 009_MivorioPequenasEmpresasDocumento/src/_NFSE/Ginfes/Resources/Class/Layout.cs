@@ -7,6 +7,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Ginfes.Resources.
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Ginfes.Resources.Class.tcIdentificacaoPrestador Prestador { get; set; }
         public long NumeroNfse { get; set; }
+        [System.Xml.Serialization.XmlAnyElement("Signature", Namespace = "http://www.w3.org/2000/09/xmldsig#")]
         public global::System.Xml.XmlElement Signature { get; set; }
     }
     [System.Xml.Serialization.XmlType(Namespace = "http://www.ginfes.com.br/cabecalho_v03.xsd")]
@@ -15,6 +16,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Ginfes.Resources.
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Ginfes.Resources.Class.tcIdentificacaoPrestador1 Prestador { get; set; }
         public string Protocolo { get; set; }
+        [System.Xml.Serialization.XmlAnyElement("Signature", Namespace = "http://www.w3.org/2000/09/xmldsig#")]
         public global::System.Xml.XmlElement Signature { get; set; }
         [System.Xml.Serialization.XmlAttribute]
         public string Id { get; set; }
@@ -27,6 +29,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Ginfes.Resources.
         public string Id { get; set; }
         public string Protocolo { get; set; }
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Ginfes.Resources.Class.tcIdentificacaoPrestador1 Prestador { get; set; }
+        [System.Xml.Serialization.XmlAnyElement("Signature", Namespace = "http://www.w3.org/2000/09/xmldsig#")]
         public global::System.Xml.XmlElement Signature { get; set; }
     }
     [System.Xml.Serialization.XmlType(Namespace = "http://www.ginfes.com.br/cabecalho_v03.xsd")]
@@ -34,6 +37,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Ginfes.Resources.
     public partial class EnviarLoteRpsEnvio
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Ginfes.Resources.Class.tcLoteRps LoteRps { get; set; }
+        [System.Xml.Serialization.XmlAnyElement("Signature", Namespace = "http://www.w3.org/2000/09/xmldsig#")]
         public global::System.Xml.XmlElement Signature { get; set; }
     }
     [System.Xml.Serialization.XmlType(Namespace = "http://www.ginfes.com.br/cabecalho_v03.xsd")]
@@ -147,6 +151,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Ginfes.Resources.
     public partial class tcRps
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Ginfes.Resources.Class.tcInfRps InfRps { get; set; }
+        [System.Xml.Serialization.XmlAnyElement("Signature", Namespace = "http://www.w3.org/2000/09/xmldsig#")]
         public global::System.Xml.XmlElement Signature { get; set; }
     }
     [System.Xml.Serialization.XmlType(Namespace = "http://www.ginfes.com.br/cabecalho_v03.xsd")]

@@ -21,6 +21,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJoinville.Res
     public partial class EnviarLoteRpsEnvio
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJoinville.Resources.Class.tcLoteRps LoteRps { get; set; }
+        [System.Xml.Serialization.XmlAnyElement("Signature", Namespace = "http://www.w3.org/2000/09/xmldsig#")]
         public global::System.Xml.XmlElement Signature { get; set; }
     }
     public partial class EnviarLoteRpsEnvioLoteRps
@@ -74,6 +75,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJoinville.Res
     public partial class tcDeclaracaoPrestacaoServico
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJoinville.Resources.Class.tcInfDeclaracaoPrestacaoServico InfDeclaracaoPrestacaoServico { get; set; }
+        [System.Xml.Serialization.XmlAnyElement("Signature", Namespace = "http://www.w3.org/2000/09/xmldsig#")]
         public global::System.Xml.XmlElement Signature { get; set; }
     }
     public partial class tcDeclaracaoPrestacaoServicoInfDeclaracaoPrestacaoServico
@@ -147,6 +149,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJoinville.Res
     public partial class tcPedidoCancelamento
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJoinville.Resources.Class.tcInfPedidoCancelamento InfPedidoCancelamento { get; set; }
+        [System.Xml.Serialization.XmlAnyElement("Signature", Namespace = "http://www.w3.org/2000/09/xmldsig#")]
         public global::System.Xml.XmlElement Signature { get; set; }
     }
     public partial class tcValoresDeclaracaoServico

@@ -49,6 +49,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.ProninV3.Resource
     public partial class EnviarLoteRpsEnvio
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.ProninV3.Resources.Class.tcLoteRps LoteRps { get; set; }
+        [System.Xml.Serialization.XmlAnyElement("Signature", Namespace = "http://www.w3.org/2000/09/xmldsig#")]
         public global::System.Xml.XmlElement Signature { get; set; }
     }
     [System.Xml.Serialization.XmlType(Namespace = "http://nfse.abase.com.br/nfse.xsd")]
@@ -108,6 +109,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.ProninV3.Resource
     public partial class tcDeclaracaoPrestacaoServico
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.ProninV3.Resources.Class.tcInfDeclaracaoPrestacaoServico InfDeclaracaoPrestacaoServico { get; set; }
+        [System.Xml.Serialization.XmlAnyElement("Signature", Namespace = "http://www.w3.org/2000/09/xmldsig#")]
         public global::System.Xml.XmlElement Signature { get; set; }
     }
     [System.Xml.Serialization.XmlType(Namespace = "http://nfse.abase.com.br/nfse.xsd")]
@@ -206,6 +208,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.ProninV3.Resource
     public partial class tcPedidoCancelamento
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.ProninV3.Resources.Class.tcInfPedidoCancelamento InfPedidoCancelamento { get; set; }
+        [System.Xml.Serialization.XmlAnyElement("Signature", Namespace = "http://www.w3.org/2000/09/xmldsig#")]
         public global::System.Xml.XmlElement Signature { get; set; }
     }
     [System.Xml.Serialization.XmlType(Namespace = "http://nfse.abase.com.br/nfse.xsd")]
