@@ -121,6 +121,20 @@ namespace MivorioPequenasEmpresasDocumento.Tests
         }
 
         [Fact]
+        public void O_proprietario_pessoa_fisica_do_veiculo_vai_com_o_CPF_de_11_digitos()
+        {
+            using (var servidor = new SefazMdfeApiServer())
+            {
+                var manifesto = Manifesto();
+                ((ModalRodoviario)manifesto.Modal).VeiculoTracao.Proprietario = new VeiculoProprietario { CnpjCpf = "52998224725", RNTRC = "87654321", Nome = "AGREGADO", IE = "ISENTO", UF = "SC", Tipo = (TipoProprietario)0 };
+
+                var lote = Cliente(servidor).Transmitir(manifesto).Xmls[0];
+
+                Assert.Equal("52998224725", lote.SelectSingleNode("//*[local-name()='veicTracao']/*[local-name()='prop']/*[local-name()='CPF']").InnerText);
+            }
+        }
+
+        [Fact]
         public void Transmitir_nao_envia_o_manifesto_com_a_UF_do_emitente_diferente_da_UF_emissora()
         {
             using (var servidor = new SefazMdfeApiServer())

@@ -324,14 +324,14 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._MDFE.Resources.Class
 
         /// <summary>
         /// A document longer than 11 characters is tagged as CNPJ, and anything up to 11 as CPF.
-        /// The value itself is always left-padded to 14.
+        /// The value is left-padded to 14 for a CNPJ and to 11 for a CPF.
         /// </summary>
         private rodoVeicReboqueProp GetMDFeVeiculReboqueProprietario(VeiculoProprietario proprietario)
         {
             return new rodoVeicReboqueProp
             {
                 ItemElementName = proprietario.CnpjCpf.Length > 11 ? ItemChoiceType2.CNPJ : ItemChoiceType2.CPF,
-                Item = proprietario.CnpjCpf.SetZerosEsquerda(14),
+                Item = proprietario.CnpjCpf.SetZerosEsquerda(proprietario.CnpjCpf.Length > 11 ? 14 : 11),
                 RNTRC = proprietario.RNTRC,
                 xNome = proprietario.Nome,
                 IE = proprietario.IE,
@@ -365,7 +365,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._MDFE.Resources.Class
             return new rodoVeicTracaoProp
             {
                 ItemElementName = proprietario.CnpjCpf.Length > 11 ? ItemChoiceType1.CNPJ : ItemChoiceType1.CPF,
-                Item = proprietario.CnpjCpf.SetZerosEsquerda(14),
+                Item = proprietario.CnpjCpf.SetZerosEsquerda(proprietario.CnpjCpf.Length > 11 ? 14 : 11),
                 RNTRC = proprietario.RNTRC,
                 xNome = proprietario.Nome,
                 IE = proprietario.IE,
@@ -569,7 +569,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._MDFE.Resources.Class
                 list.Add(new TMDFeInfMDFeAutXML
                 {
                     ItemElementName = item.CnpjCpf.Length > 11 ? ItemChoiceType.CNPJ : ItemChoiceType.CPF,
-                    Item = item.CnpjCpf.SetZerosEsquerda(14)
+                    Item = item.CnpjCpf.SetZerosEsquerda(item.CnpjCpf.Length > 11 ? 14 : 11)
                 });
             }
 
