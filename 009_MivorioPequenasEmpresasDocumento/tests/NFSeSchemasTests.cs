@@ -185,6 +185,19 @@ namespace MivorioPequenasEmpresasDocumento.Tests
             }
         }
 
+        /// <summary>Cariacica assina o tbnfd e põe a assinatura antes do seu fechamento.</summary>
+        [Fact]
+        public void O_lote_de_Cariacica_vai_assinado_no_tbnfd()
+        {
+            var provedor = Provedor("NotaNfseCariacica");
+            MontarEnvio(provedor, Nota());
+            var xml = (string)typeof(NotaEletronicaServico).GetProperty("Xml", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(provedor);
+
+            var raiz = XmlUtils.GetXmlDocument(xml).DocumentElement;
+            Assert.Equal("tbnfd", raiz.Name);
+            Assert.Equal(new[] { "nfd", "Signature" }, raiz.ChildNodes.Cast<System.Xml.XmlNode>().Select(n => n.LocalName));
+        }
+
         [Fact]
         public void Um_lote_sem_elemento_obrigatorio_e_recusado()
         {
