@@ -198,6 +198,25 @@ namespace MivorioPequenasEmpresasDocumento.Tests
             Assert.Equal(new[] { "nfd", "Signature" }, raiz.ChildNodes.Cast<System.Xml.XmlNode>().Select(n => n.LocalName));
         }
 
+        /// <summary>O NfseNet lê as mensagens da recusa do lote no namespace em que o serviço responde.</summary>
+        [Fact]
+        public void A_recusa_do_lote_do_NfseNet_volta_com_as_mensagens_do_servico()
+        {
+            var resposta = XmlUtils.GetXmlDocument("<EnviarLoteRpsResposta xmlns=\"http://www.abrasf.org.br/ABRASF/arquivos/nfse.xsd\"><ListaMensagemRetorno><MensagemRetorno>" +
+                "<Codigo>E10</Codigo><Mensagem>RPS já informado</Mensagem><Correcao>Informe outro número</Correcao></MensagemRetorno></ListaMensagemRetorno></EnviarLoteRpsResposta>").DocumentElement;
+            object mensagens;
+            try
+            {
+                mensagens = typeof(NotaEletronicaServico).GetMethod("GetReturnTrasmitir", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(Provedor("NotaNfseNet"), new object[] { resposta });
+            }
+            catch (TargetInvocationException e)
+            {
+                throw e.InnerException;
+            }
+
+            Assert.Equal("RPS já informado\r\nCorreção: Informe outro número", ((System.Collections.Generic.Dictionary<string, string>)mensagens)["E10"]);
+        }
+
         [Fact]
         public void Um_lote_sem_elemento_obrigatorio_e_recusado()
         {

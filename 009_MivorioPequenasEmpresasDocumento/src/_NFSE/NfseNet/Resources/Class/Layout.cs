@@ -25,6 +25,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseNet.Resources
         Cnpj,
         Cpf,
     }
+    [System.Xml.Serialization.XmlType(Namespace = "http://www.abrasf.org.br/ABRASF/arquivos/nfse.xsd")]
+    [System.Xml.Serialization.XmlRoot(Namespace = "http://www.abrasf.org.br/ABRASF/arquivos/nfse.xsd", IsNullable = false)]
     public partial class ListaMensagemRetorno
     {
         [System.Xml.Serialization.XmlElement("MensagemRetorno")]
@@ -133,11 +135,12 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseNet.Resources
         [System.Xml.Serialization.XmlAttribute]
         public string id { get; set; }
     }
+    [System.Xml.Serialization.XmlType(Namespace = "http://www.abrasf.org.br/ABRASF/arquivos/nfse.xsd")]
     public partial class tcMensagemRetorno
     {
         public string Codigo { get; set; }
-        public object Mensagem { get; set; }
-        public object Correcao { get; set; }
+        public string Mensagem { get; set; }
+        public string Correcao { get; set; }
     }
     public partial class tcPedidoCancelamento
     {
