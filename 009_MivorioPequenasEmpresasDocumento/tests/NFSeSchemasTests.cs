@@ -217,6 +217,21 @@ namespace MivorioPequenasEmpresasDocumento.Tests
             Assert.Equal("RPS já informado\r\nCorreção: Informe outro número", ((System.Collections.Generic.Dictionary<string, string>)mensagens)["E10"]);
         }
 
+        /// <summary>As marcas XxxSpecified do layout só dizem se o elemento Xxx vai; elas mesmas não vão.</summary>
+        [Theory]
+        [InlineData("NotaDeiss")]
+        [InlineData("NotaNfseJoinville")]
+        [InlineData("NotaNotaCarioca")]
+        [InlineData("NotaSimpliss2_03")]
+        public void O_envio_nao_leva_as_marcas_Specified_do_layout(string nome)
+        {
+            var provedor = Provedor(nome);
+            MontarEnvio(provedor, Nota());
+            var xml = (string)typeof(NotaEletronicaServico).GetProperty("Xml", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(provedor);
+
+            Assert.DoesNotContain(XmlUtils.GetXmlDocument(xml).GetElementsByTagName("*").Cast<System.Xml.XmlNode>(), n => n.LocalName.EndsWith("Specified"));
+        }
+
         [Fact]
         public void Um_lote_sem_elemento_obrigatorio_e_recusado()
         {

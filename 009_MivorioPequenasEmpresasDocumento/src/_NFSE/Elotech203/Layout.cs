@@ -105,6 +105,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Elotech203
         [System.Xml.Serialization.XmlArrayItem("ItemServico", IsNullable = false)]
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Elotech203.tcItemServico[] ListaItensServico { get; set; }
         public int ResponsavelRetencao { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ResponsavelRetencaoSpecified { get; set; }
     }
     public partial class tcDadosTomador
@@ -128,6 +129,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Elotech203
         public int CodigoMunicipio { get; set; }
         public string Uf { get; set; }
         public string Cep { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool CodigoMunicipioSpecified { get; set; }
     }
     public partial class tcIdentificacaoNfse
@@ -159,6 +161,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Elotech203
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Elotech203.tcCpfCnpj CpfCnpj { get; set; }
         public string InscricaoMunicipal { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool InscricaoMunicipalSpecified { get; set; }
     }
     public partial class tcInfDeclaracaoPrestacaoServico
@@ -238,15 +241,19 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Elotech203
     {
         public decimal ValorServicos { get; set; }
         public decimal Aliquota { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool AliquotaSpecified { get; set; }
         public decimal AliquotaCofins { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool AliquotaCofinsSpecified { get; set; }
         public decimal AliquotaInss { get; set; }
         public decimal AliquotaIr { get; set; }
         public decimal AliquotaPis { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool AliquotaPisSpecified { get; set; }
         public decimal AliquotaCsll { get; set; }
         public decimal ValorDeducoes { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ValorDeducoesSpecified { get; set; }
         public decimal OutrasRetencoes { get; set; }
         public decimal DescontoCondicionado { get; set; }
@@ -254,37 +261,55 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Elotech203
         public int AliquotaTotTributos { get; set; }
         public decimal DescontoIncondicionado { get; set; }
         public sbyte RetidoCofins { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool RetidoCofinsSpecified { get; set; }
         public int RetidoCpp { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool RetidoOutrasRetencoesSpecified { get; set; }
         public sbyte RetidoPis { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool RetidoPisSpecified { get; set; }
         public decimal ValorCofins { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ValorCofinsSpecified { get; set; }
         public decimal ValorPis { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ValorPisSpecified { get; set; }
         public sbyte RetidoCsll { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool RetidoCsllSpecified { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ValorCsllSpecified { get; set; }
         public decimal ValorCsll { get; set; }
         public sbyte RetidoInss { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool RetidoInssSpecified { get; set; }
         public decimal ValorInss { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ValorInssSpecified { get; set; }
         public sbyte RetidoIr { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool RetidoIrSpecified { get; set; }
         public decimal ValorIr { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ValorIrSpecified { get; set; }
         public sbyte RetidoOutrasRetencoes { get; set; }
         public int ValorCpp { get; set; }
         public decimal ValorIss { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ValorIssSpecified { get; set; }
         public int ValTotTributos { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool AliquotaCsllSpecified { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool AliquotaInssSpecified { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool AliquotaIrSpecified { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool OutrasRetencoesSpecified { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool DescontoCondicionadoSpecified { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool DescontoIncondicionadoSpecified { get; set; }
     }
     public enum tsUnidade

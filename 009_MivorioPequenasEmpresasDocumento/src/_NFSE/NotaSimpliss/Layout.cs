@@ -128,10 +128,14 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss
         public int ExigibilidadeISS { get; set; }
         public int MunicipioIncidencia { get; set; }
         public string NumeroProcesso { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool CodigoCnaeSpecified { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool CodigoMunicipioSpecified { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool MunicipioIncidenciaSpecified { get; set; }
         public int CodigoPais { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool CodigoPaisSpecified { get; set; }
     }
     public partial class tcDadosTomador
@@ -157,7 +161,9 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss
         public string Uf { get; set; }
         public string Cep { get; set; }
         public int CodigoPais { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool CodigoMunicipioSpecified { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool CodigoPaisSpecified { get; set; }
     }
     public partial class tcIdentificacaoNfse
@@ -230,28 +236,40 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss
     {
         public decimal ValorServicos { get; set; }
         public decimal ValorDeducoes { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ValorDeducoesSpecified { get; set; }
         public decimal ValorPis { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ValorPisSpecified { get; set; }
         public decimal ValorCofins { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ValorCofinsSpecified { get; set; }
         public decimal ValorInss { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ValorInssSpecified { get; set; }
         public decimal ValorIr { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ValorIrSpecified { get; set; }
         public decimal ValorCsll { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ValorCsllSpecified { get; set; }
         public decimal OutrasRetencoes { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool OutrasRetencoesSpecified { get; set; }
         public decimal DescontoCondicionado { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool DescontoCondicionadoSpecified { get; set; }
         public decimal DescontoIncondicionado { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool DescontoIncondicionadoSpecified { get; set; }
         public decimal ValTotTributos { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ValTotTributosSpecified { get; set; }
         public decimal ValorIss { get; set; }
         public decimal Aliquota { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool AliquotaSpecified { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ValorIssSpecified { get; set; }
     }
 }

@@ -202,6 +202,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.BhIss.Resources.C
         public decimal Aliquota { get; set; }
         public decimal ValorLiquidoNfse { get; set; }
         public decimal DescontoIncondicionado { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool DescontoIncondicionadoSpecified { get; set; }
     }
 }

@@ -129,6 +129,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Coplan.Resources.
         public int CodigoCancelamento { get; set; }
         [System.Xml.Serialization.XmlAttribute]
         public string Id { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool CodigoCancelamentoSpecified { get; set; }
     }
     public partial class tcInfRps

@@ -70,6 +70,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Isse.Resources.Cl
     {
         public string Telefone { get; set; }
         public string Email { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool TelefoneSpecified { get; set; }
     }
     public partial class tcCpfCnpj
@@ -91,6 +92,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Isse.Resources.Cl
         public int CodigoMunicipio { get; set; }
         public sbyte IssRetido { get; set; }
         public int ResponsavelRetencao { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ResponsavelRetencaoSpecified { get; set; }
         public sbyte ExigibilidadeISS { get; set; }
         public int MunicipioIncidencia { get; set; }
@@ -138,6 +140,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Isse.Resources.Cl
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Isse.Resources.Class.tcCpfCnpj CpfCnpj { get; set; }
         public string InscricaoMunicipal { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool InscricaoMunicipalSpecified { get; set; }
     }
     public partial class tcInfDeclaracaoPrestacaoServico

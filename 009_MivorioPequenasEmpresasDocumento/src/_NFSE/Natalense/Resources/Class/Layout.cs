@@ -202,6 +202,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Natalense.Resourc
         public decimal BaseCalculo { get; set; }
         public decimal Aliquota { get; set; }
         public decimal ValorLiquidoNfse { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool BaseCalculoSpecified { get; set; }
     }
     public partial class WsNotaNatalenseHomologacao

@@ -178,11 +178,17 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseCanoas.Resour
         public decimal BaseCalculo { get; set; }
         public decimal Aliquota { get; set; }
         public decimal ValorLiquidoNfse { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ValorDeducoesSpecified { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ValorPisSpecified { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ValorInssSpecified { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool OutrasRetencoesSpecified { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool DescontoIncondicionadoSpecified { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool DescontoCondicionadoSpecified { get; set; }
     }
 }

@@ -124,6 +124,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseErechim.Resou
         public sbyte ExigibilidadeISS { get; set; }
         public int MunicipioIncidencia { get; set; }
         public sbyte ResponsavelRetencao { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ResponsavelRetencaoSpecified { get; set; }
     }
     [System.Xml.Serialization.XmlType(Namespace = "http://www.abrasf.org.br/nfse.xsd")]
@@ -198,6 +199,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseErechim.Resou
         public int CodigoCancelamento { get; set; }
         [System.Xml.Serialization.XmlAttribute]
         public string Id { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool CodigoCancelamentoSpecified { get; set; }
     }
     [System.Xml.Serialization.XmlType(Namespace = "http://www.abrasf.org.br/nfse.xsd")]

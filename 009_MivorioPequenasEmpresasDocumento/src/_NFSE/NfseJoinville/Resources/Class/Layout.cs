@@ -164,14 +164,23 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJoinville.Res
         public decimal ValorIss { get; set; }
         public decimal Aliquota { get; set; }
         public decimal DescontoIncondicionado { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ValorDeducoesSpecified { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ValorPisSpecified { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ValorCofinsSpecified { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ValorInssSpecified { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ValorIrSpecified { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ValorCsllSpecified { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ValorIssSpecified { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool AliquotaSpecified { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool DescontoIncondicionadoSpecified { get; set; }
     }
 }

@@ -173,26 +173,37 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfsePortoVelho.Re
     {
         public decimal ValorServicos { get; set; }
         public decimal ValorDeducoes { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ValorDeducoesSpecified { get; set; }
         public decimal ValorPis { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ValorPisSpecified { get; set; }
         public decimal ValorCofins { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ValorCofinsSpecified { get; set; }
         public decimal ValorInss { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ValorInssSpecified { get; set; }
         public decimal ValorCsll { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ValorCsllSpecified { get; set; }
         public decimal OutrasRetencoes { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool OutrasRetencoesSpecified { get; set; }
         public decimal ValorIss { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ValorIssSpecified { get; set; }
         public decimal Aliquota { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool AliquotaSpecified { get; set; }
         public decimal DescontoCondicionado { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool DescontoCondicionadoSpecified { get; set; }
         public decimal DescontoIncondicionado { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool DescontoIncondicionadoSpecified { get; set; }
         public decimal ValorIr { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ValorIrSpecified { get; set; }
     }
 }

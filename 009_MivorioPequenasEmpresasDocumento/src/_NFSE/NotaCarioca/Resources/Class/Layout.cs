@@ -211,6 +211,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaCarioca.Resou
         public decimal OutrasRetencoes { get; set; }
         public decimal BaseCalculo { get; set; }
         public decimal Aliquota { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool OutrasRetencoesSpecified { get; set; }
     }
 }

@@ -96,11 +96,13 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaIsIss.Resourc
         public string CodigoTributacaoMunicipio { get; set; }
         public string Discriminacao { get; set; }
         public int CodigoMunicipio { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool CodigoCnaeSpecified { get; set; }
         public sbyte IssRetido { get; set; }
         public sbyte ExigibilidadeISS { get; set; }
         public string NumeroProcesso { get; set; }
         public int MunicipioIncidencia { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool MunicipioIncidenciaSpecified { get; set; }
     }
     public partial class tcDadosTomador
@@ -166,6 +168,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaIsIss.Resourc
         public int CodigoCancelamento { get; set; }
         [System.Xml.Serialization.XmlAttribute]
         public string Id { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool CodigoCancelamentoSpecified { get; set; }
     }
     public partial class tcInfRps
@@ -199,22 +202,31 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaIsIss.Resourc
     {
         public decimal ValorServicos { get; set; }
         public decimal ValorDeducoes { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ValorDeducoesSpecified { get; set; }
         public decimal ValorPis { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ValorPisSpecified { get; set; }
         public decimal ValorCofins { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ValorCofinsSpecified { get; set; }
         public decimal ValorInss { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ValorInssSpecified { get; set; }
         public decimal ValorIr { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ValorIrSpecified { get; set; }
         public decimal ValorCsll { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ValorCsllSpecified { get; set; }
         public decimal OutrasRetencoes { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool OutrasRetencoesSpecified { get; set; }
         public decimal ValorIss { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ValorIssSpecified { get; set; }
         public decimal Aliquota { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool AliquotaSpecified { get; set; }
         public decimal DescontoIncondicionado { get; set; }
     }

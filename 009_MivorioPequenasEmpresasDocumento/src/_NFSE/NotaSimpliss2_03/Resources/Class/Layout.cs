@@ -64,6 +64,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss2_03.
         public sbyte ExigibilidadeISS { get; set; }
         public int MunicipioIncidencia { get; set; }
         public sbyte? ResponsavelRetencao { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ResponsavelRetencaoSpecified { get; set; }
     }
     public partial class tcDadosTomador

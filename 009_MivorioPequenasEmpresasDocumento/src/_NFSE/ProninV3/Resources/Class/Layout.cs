@@ -181,6 +181,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.ProninV3.Resource
         public int CodigoCancelamento { get; set; }
         [System.Xml.Serialization.XmlAttribute]
         public string Id { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool CodigoCancelamentoSpecified { get; set; }
     }
     [System.Xml.Serialization.XmlType(Namespace = "http://nfse.abase.com.br/nfse.xsd")]

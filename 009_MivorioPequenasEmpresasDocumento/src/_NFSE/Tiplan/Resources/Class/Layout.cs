@@ -80,6 +80,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Tiplan.Resources.
         public sbyte ExigibilidadeISS { get; set; }
         public int MunicipioIncidencia { get; set; }
         public sbyte ResponsavelRetencao { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public bool ResponsavelRetencaoSpecified { get; set; }
     }
     [System.Xml.Serialization.XmlType(Namespace = "http://www.abrasf.org.br/nfse.xsd")]
