@@ -232,6 +232,18 @@ namespace MivorioPequenasEmpresasDocumento.Tests
             Assert.DoesNotContain(XmlUtils.GetXmlDocument(xml).GetElementsByTagName("*").Cast<System.Xml.XmlNode>(), n => n.LocalName.EndsWith("Specified"));
         }
 
+        /// <summary>Joinville escolhe os elementos do contato do tomador pelos nomes que lhes dá (ItemsElementName).</summary>
+        [Fact]
+        public void O_contato_do_tomador_de_Joinville_vai_com_telefone_e_email()
+        {
+            var provedor = Provedor("NotaNfseJoinville");
+            MontarEnvio(provedor, Nota());
+            var xml = (string)typeof(NotaEletronicaServico).GetProperty("Xml", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(provedor);
+
+            var contato = XmlUtils.GetXmlDocument(xml).GetElementsByTagName("Contato").Cast<System.Xml.XmlNode>().Single();
+            Assert.Equal(new[] { "Telefone 32221111", "Email cliente@teste.com.br" }, contato.ChildNodes.Cast<System.Xml.XmlNode>().Select(n => n.Name + " " + n.InnerText));
+        }
+
         [Fact]
         public void Um_lote_sem_elemento_obrigatorio_e_recusado()
         {

@@ -39,8 +39,11 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJoinville.Res
     }
     public partial class tcContato
     {
-        [System.Xml.Serialization.XmlElement("ItemsElementName")]
+        [System.Xml.Serialization.XmlIgnore]
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJoinville.Resources.Class.ItemsChoiceType3[] ItemsElementName { get; set; }
+        [System.Xml.Serialization.XmlElement("Email", typeof(string))]
+        [System.Xml.Serialization.XmlElement("Telefone", typeof(string))]
+        [System.Xml.Serialization.XmlChoiceIdentifier("ItemsElementName")]
         public object[] Items { get; set; }
     }
     public partial class tcCpfCnpj
