@@ -58,6 +58,17 @@ INSERT INTO TBL_COMPRAS_NOTAFISCAL_ENTRADA_ITENS (CD_ITEM, CD_ENTRADA, CD_MATERI
             Assert.Equal(new[] { (int)statusComSaldo, (int)EStatusLancamento.Finalizado, (int)EStatusLancamento.Finalizado }, Status());
         }
 
+        [Fact]
+        public void UmItemDaEntradaNaoDaAsOrdensMaisDoQueTem()
+        {
+            BancoServicos.Executar("UPDATE TBL_COMPRAS_NOTAFISCAL_ENTRADA_ITENS SET NR_QUANTIDADE = 7 WHERE CD_ENTRADA = 8210 AND CD_ITEM = 8211");
+            using (var contexto = new BancoContexto())
+                new CompraServico(contexto, 82, 1).ConsumirOrdensCompraEmNotasCompra(8210, new List<int> { 8201, 8202 }, true, null);
+
+            // 6 of the 7 go to order 8201's open 6, the one left to order 8202 (3 open)
+            Assert.Equal("8201/1<-8210/8211=6 8201/1<-8299/8299=4 8201/2<-8210/8212=2 8202/1<-8210/8211=1 8203/1<-8299/8298=2", Vinculos());
+        }
+
         [Theory]
         [InlineData(EStatusLancamento.Autorizada, EStatusLancamento.Autorizada)]
         [InlineData(EStatusLancamento.Indefinido, EStatusLancamento.Finalizado)] // no status given: finished

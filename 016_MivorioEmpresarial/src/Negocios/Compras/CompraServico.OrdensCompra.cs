@@ -33,7 +33,7 @@ namespace Mivorio.Empresarial.Negocios.Compras
 
         /// <summary>
         /// Links the entry invoice's items to the orders' items of the same material (the quantity still open on the order item, at most
-        /// the entry item's), then sets each order's status: finished, or partially finished when consumed partially and some balance is left.
+        /// what the entry item has not yet given to another order item), then sets each order's status: finished, or partially finished when consumed partially and some balance is left.
         /// </summary>
         public void ConsumirOrdensCompraEmNotasCompra(int codigoEntrada, List<int> codigosOrdensCompra, bool consumirParcialmente, object lancamentosTemporarios)
         {
@@ -41,8 +41,9 @@ namespace Mivorio.Empresarial.Negocios.Compras
             {
                 var faturado = _contexto.Query<decimal?>("SELECT SUM(NR_QUANTIDADE_FATURADA) FROM TBL_COMPRAS_ORDEM_COMPRA_ITENS_NF_ENTRADA WHERE CD_ORDEM_COMPRA = @ordem AND CD_ITEM = @item",
                     new DataParameter("ordem", item.CodigoOrdemCompra), new DataParameter("item", item.CodigoItem)).FirstOrDefault() ?? 0m;
-                var entrada = _contexto.Query<ItemEntrada>("SELECT CD_ITEM AS CodigoItem, ISNULL(NR_QUANTIDADE, 0) AS Quantidade FROM TBL_COMPRAS_NOTAFISCAL_ENTRADA_ITENS WHERE CD_ENTRADA = @entrada AND CD_MATERIAL = @material ORDER BY CD_ITEM",
-                    new DataParameter("entrada", codigoEntrada), new DataParameter("material", item.CodigoMercadoria)).FirstOrDefault();
+                var entrada = _contexto.Query<ItemEntrada>("SELECT E.CD_ITEM AS CodigoItem, ISNULL(E.NR_QUANTIDADE, 0) - ISNULL((SELECT SUM(V.NR_QUANTIDADE_FATURADA) FROM TBL_COMPRAS_ORDEM_COMPRA_ITENS_NF_ENTRADA V " +
+                    "WHERE V.CD_LANCAMENTO_ENTRADA = E.CD_ENTRADA AND V.CD_ITEM_ENTRADA = E.CD_ITEM), 0) AS Quantidade FROM TBL_COMPRAS_NOTAFISCAL_ENTRADA_ITENS E WHERE E.CD_ENTRADA = @entrada AND E.CD_MATERIAL = @material ORDER BY E.CD_ITEM",
+                    new DataParameter("entrada", codigoEntrada), new DataParameter("material", item.CodigoMercadoria)).FirstOrDefault(e => e.Quantidade > 0);
                 var quantidade = Math.Min(item.Quantidade - faturado, entrada?.Quantidade ?? 0m);
                 if (entrada == null || quantidade <= 0)
                     continue;
