@@ -35,7 +35,11 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseDuqueCaxias.R
     }
     public partial class EnviarLoteRpsResposta
     {
-        public global::System.Array ItemsElementName { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseDuqueCaxias.Resources.Class.ItemsChoiceType3[] ItemsElementName { get; set; }
+        [System.Xml.Serialization.XmlElement("Protocolo", typeof(string))]
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseDuqueCaxias.Resources.Class.ListaMensagemRetorno))]
+        [System.Xml.Serialization.XmlChoiceIdentifier("ItemsElementName")]
         public object[] Items { get; set; }
     }
     public partial class EnviarLoteRpsRespostaItems
@@ -49,6 +53,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseDuqueCaxias.R
     public enum ItemsChoiceType3
     {
         Protocolo,
+        ListaMensagemRetorno,
     }
     public partial class ListaMensagemRetorno
     {

@@ -36,7 +36,10 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseOsasco.Resour
     }
     public partial class EnviarLoteRpsResposta
     {
-        public global::System.Array ItemsElementName { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseOsasco.Resources.Class.ItemsChoiceType3[] ItemsElementName { get; set; }
+        [System.Xml.Serialization.XmlElement("Protocolo", typeof(string))]
+        [System.Xml.Serialization.XmlChoiceIdentifier("ItemsElementName")]
         public object[] Items { get; set; }
     }
     public partial class EnviarLoteRpsRespostaItems

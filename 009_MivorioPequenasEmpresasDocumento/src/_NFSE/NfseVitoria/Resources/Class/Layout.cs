@@ -52,7 +52,10 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseVitoria.Resou
     [System.Xml.Serialization.XmlRoot(Namespace = "http://www.abrasf.org.br/nfse.xsd", IsNullable = false)]
     public partial class EnviarLoteRpsResposta
     {
-        public global::System.Array ItemsElementName { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseVitoria.ItemsChoiceType3[] ItemsElementName { get; set; }
+        [System.Xml.Serialization.XmlElement("Protocolo", typeof(string))]
+        [System.Xml.Serialization.XmlChoiceIdentifier("ItemsElementName")]
         public object[] Items { get; set; }
     }
     [System.Xml.Serialization.XmlType(Namespace = "http://www.abrasf.org.br/nfse.xsd")]
