@@ -61,5 +61,76 @@ namespace MivorioPequenasEmpresasDocumento.Tests
 
             Assert.Equal("PROT-77", Chamar(Provedor(provedor), "GetProtocolo", resposta));
         }
+
+        /// <summary>A recusa do serviço volta com as mensagens (ListaMensagemRetorno) que o provedor lê da resposta.</summary>
+        [Theory]
+        [InlineData("NotaAgili", "GetMensagensRetorno", "CancelarNfseResposta", "")]
+        [InlineData("NotaAgili", "GetMensagensRetorno", "ConsultarLoteRpsResposta", "")]
+        [InlineData("NotaDeiss", "GetMensagensRetorno", "CancelarNfseResposta", "")]
+        [InlineData("NotaDeiss", "GetMensagensRetorno", "ConsultarNfseRpsResposta", "")]
+        [InlineData("NotaDeiss", "GetMensagensRetorno", "GerarNfseResposta", "")]
+        [InlineData("NotaIsse", "GetMensagensRetorno", "CancelarNfseResposta", "")]
+        [InlineData("NotaIsse", "GetMensagensRetorno", "ConsultarLoteRpsResposta", "")]
+        [InlineData("NotaIsse", "GetMensagensRetorno", "EnviarLoteRpsSincronoResposta", "")]
+        [InlineData("NotaNatalense", "GetMensagensRetorno", "CancelarNfseResposta", "")]
+        [InlineData("NotaNatalense", "GetMensagensRetorno", "ConsultarLoteRpsResposta", "")]
+        [InlineData("NotaNatalense", "GetMensagensRetorno", "EnviarLoteRpsResposta", "")]
+        [InlineData("NotaNfseDuqueCaxias", "GetMensagensRetorno", "CancelarNfseResposta", "")]
+        [InlineData("NotaNfseDuqueCaxias", "GetMensagensRetorno", "ConsultarLoteRpsResposta", "")]
+        [InlineData("NotaNfseDuqueCaxias", "GetMensagensRetorno", "EnviarLoteRpsResposta", "")]
+        [InlineData("NotaPublica", "GetMensagensRetorno", "CancelarNfseResposta", "")]
+        [InlineData("NotaPublica", "GetMensagensRetorno", "ConsultarLoteRpsResposta", "")]
+        [InlineData("NotaPublica", "GetMensagensRetorno", "EnviarLoteRpsResposta", "")]
+        [InlineData("NotaNfseJoaoPessoa", "GetMensagensRetorno", "CancelarNfseResposta", "http://www.abrasf.org.br/nfse.xsd")]
+        [InlineData("NotaNfseJoaoPessoa", "GetMensagensRetorno", "ConsultarLoteRpsResposta", "http://www.abrasf.org.br/nfse.xsd")]
+        [InlineData("NotaNfseJoaoPessoa", "GetMensagensRetorno", "EnviarLoteRpsResposta", "http://www.abrasf.org.br/nfse.xsd")]
+        [InlineData("NotaErechim", "ObterMensagensRetorno", "CancelarNfseResposta", "http://www.abrasf.org.br/nfse.xsd")]
+        [InlineData("NotaErechim", "ObterMensagensRetorno", "ConsultarNfseFaixaResposta", "http://www.abrasf.org.br/nfse.xsd")]
+        [InlineData("NotaErechim", "ObterMensagensRetorno", "EnviarLoteRpsSincronoResposta", "http://www.abrasf.org.br/nfse.xsd")]
+        [InlineData("NotaOsasco", "GetMensagensRetorno", "CancelarNfseResposta", "")]
+        [InlineData("NotaOsasco", "GetMensagensRetorno", "ConsultarLoteRpsResposta", "")]
+        [InlineData("NotaSantana", "GetMensagensRetorno", "CancelarNfseResposta", "")]
+        [InlineData("NotaSantana", "GetMensagensRetorno", "ConsultarLoteRpsResposta", "")]
+        [InlineData("NotaSantana", "GetMensagensRetorno", "EnviarLoteRpsSincronoResposta", "")]
+        [InlineData("NotaSaoLeopoldo", "GetMensagensRetorno", "CancelarNfseResposta", "")]
+        [InlineData("NotaSaoLeopoldo", "GetMensagensRetorno", "ConsultarLoteRpsResposta", "")]
+        [InlineData("NotaNfseVitoria", "GetMensagensRetorno", "CancelarNfseResposta", "http://www.abrasf.org.br/nfse.xsd")]
+        [InlineData("NotaNfseVitoria", "GetMensagensRetorno", "ConsultarLoteRpsResposta", "http://www.abrasf.org.br/nfse.xsd")]
+        [InlineData("NotaNotaIsIss", "GetMensagensRetorno", "CancelarNfseResposta", "")]
+        [InlineData("NotaNotaLegal", "GetMensagensRetorno", "CancelarNfseResposta", "")]
+        [InlineData("NotaNotaLegal", "GetMensagensRetorno", "ConsultarLoteRpsResposta", "")]
+        [InlineData("NotaNotaLegal", "GetMensagensRetorno", "GerarNfseResposta", "")]
+        [InlineData("NotaProdata", "GetMensagensRetorno", "EnviarLoteRpsResposta", "")]
+        [InlineData("NotaNfseVitoria", "GetMensagensRetorno", "ConsultarLoteRpsResposta", "http://www.abrasf.org.br/nfse.xsd", "ListaMensagemRetornoLote")]
+        [InlineData("NotaNotaLegal", "GetMensagensRetorno", "ConsultarLoteRpsResposta", "", "ListaMensagemRetornoLote")]
+        public void A_recusa_volta_com_as_mensagens_do_servico(string provedor, string metodo, string raiz, string ns, string lista = "ListaMensagemRetorno")
+        {
+            var resposta = "<" + raiz + " xmlns=\"" + ns + "\"><" + lista + "><MensagemRetorno><Codigo>E10</Codigo><Mensagem>RPS já informado</Mensagem>" +
+                "<Correcao>Informe outro número</Correcao></MensagemRetorno></" + lista + "></" + raiz + ">";
+
+            var mensagens = (Dictionary<string, string>)Chamar(Provedor(provedor), metodo, resposta);
+
+            Assert.StartsWith("RPS já informado", Assert.Contains("E10", mensagens));
+        }
+
+        /// <summary>A consulta do lote que volta com as notas (ListaNfse) deixa a resposta em Xml.</summary>
+        [Theory]
+        [InlineData("NotaAgili", "")]
+        [InlineData("NotaNatalense", "")]
+        [InlineData("NotaPublica", "")]
+        [InlineData("NotaOsasco", "")]
+        [InlineData("NotaSantana", "")]
+        [InlineData("NotaSaoLeopoldo", "")]
+        [InlineData("NotaNfseVitoria", "http://www.abrasf.org.br/nfse.xsd")]
+        [InlineData("NotaNotaIsIss", "")]
+        [InlineData("NotaNotaLegal", "")]
+        public void A_consulta_do_lote_com_as_notas_fica_em_Xml(string provedor, string ns)
+        {
+            var resposta = "<ConsultarLoteRpsResposta xmlns=\"" + ns + "\"><ListaNfse><CompNfse /></ListaNfse></ConsultarLoteRpsResposta>";
+            var nota = Provedor(provedor);
+
+            Assert.Empty((Dictionary<string, string>)Chamar(nota, "GetMensagensRetorno", resposta));
+            Assert.Equal(resposta, typeof(NotaEletronicaServico).GetProperty("Xml", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(nota));
+        }
     }
 }

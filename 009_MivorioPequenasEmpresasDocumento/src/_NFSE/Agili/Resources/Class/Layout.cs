@@ -7,6 +7,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Agili.Resources.C
     }
     public partial class CancelarNfseResposta
     {
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Agili.Resources.Class.ListaMensagemRetorno))]
         public object Item { get; set; }
     }
     public partial class ConsultarLoteRpsEnvio
@@ -17,6 +18,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Agili.Resources.C
     public partial class ConsultarLoteRpsResposta
     {
         public int Situacao { get; set; }
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Agili.Resources.Class.ListaMensagemRetorno))]
+        [System.Xml.Serialization.XmlElement("ListaNfse", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Agili.Resources.Class.ConsultarLoteRpsRespostaListaNfse))]
         public object Item { get; set; }
     }
     public partial class ConsultarLoteRpsRespostaListaNfse
@@ -39,8 +42,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Agili.Resources.C
     public partial class ListaMensagemRetornoMensagemRetorno
     {
         public string Codigo { get; set; }
-        public object Mensagem { get; set; }
-        public object Correcao { get; set; }
+        public string Mensagem { get; set; }
+        public string Correcao { get; set; }
     }
     public partial class tcCancelamentoNfse
     {

@@ -16,6 +16,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Deiss.Resources.C
     }
     public partial class CancelarNfseResposta
     {
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Deiss.Resources.Class.ListaMensagemRetorno))]
         public object Item { get; set; }
     }
     public partial class ConsultarNfseRpsEnvio
@@ -25,6 +26,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Deiss.Resources.C
     }
     public partial class ConsultarNfseRpsResposta
     {
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Deiss.Resources.Class.ListaMensagemRetorno))]
         public object Item { get; set; }
     }
     public partial class GerarNfseEnvio
@@ -33,6 +35,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Deiss.Resources.C
     }
     public partial class GerarNfseResposta
     {
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Deiss.Resources.Class.ListaMensagemRetorno))]
         public object Item { get; set; }
     }
     public enum ItemChoiceType

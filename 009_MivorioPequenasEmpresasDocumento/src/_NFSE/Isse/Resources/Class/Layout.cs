@@ -10,6 +10,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Isse.Resources.Cl
     }
     public partial class CancelarNfseResposta
     {
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Isse.Resources.Class.ListaMensagemRetorno))]
         public object Item { get; set; }
     }
     public partial class ConsultarLoteRpsEnvio
@@ -19,6 +20,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Isse.Resources.Cl
     }
     public partial class ConsultarLoteRpsResposta
     {
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Isse.Resources.Class.ListaMensagemRetorno))]
         public object Item { get; set; }
     }
     public partial class ConsultarLoteRpsRespostaListaNfse
@@ -36,6 +38,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Isse.Resources.Cl
     public partial class EnviarLoteRpsSincronoResposta
     {
         public string Protocolo { get; set; }
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Isse.Resources.Class.ListaMensagemRetorno))]
         public object Item { get; set; }
     }
     public enum ItemChoiceType

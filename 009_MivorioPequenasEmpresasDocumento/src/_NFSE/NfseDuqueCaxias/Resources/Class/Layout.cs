@@ -10,6 +10,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseDuqueCaxias.R
     }
     public partial class CancelarNfseResposta
     {
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseDuqueCaxias.Resources.Class.ListaMensagemRetorno))]
         public object Item { get; set; }
     }
     public partial class ConsultarLoteRpsEnvio
@@ -19,6 +20,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseDuqueCaxias.R
     }
     public partial class ConsultarLoteRpsResposta
     {
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseDuqueCaxias.Resources.Class.ListaMensagemRetorno))]
         public object Item { get; set; }
     }
     public partial class ConsultarLoteRpsRespostaListaNfse
@@ -63,8 +65,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseDuqueCaxias.R
     public partial class ListaMensagemRetornoMensagemRetorno
     {
         public string Codigo { get; set; }
-        public object Mensagem { get; set; }
-        public object Correcao { get; set; }
+        public string Mensagem { get; set; }
+        public string Correcao { get; set; }
     }
     [System.Xml.Serialization.XmlType(Namespace = "http://www.w3.org/2000/09/xmldsig#")]
     [System.Xml.Serialization.XmlRoot("Signature", Namespace = "http://www.w3.org/2000/09/xmldsig#", IsNullable = false)]

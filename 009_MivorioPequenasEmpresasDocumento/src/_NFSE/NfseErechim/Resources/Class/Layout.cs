@@ -16,6 +16,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseErechim.Resou
     [System.Xml.Serialization.XmlRoot(Namespace = "http://www.abrasf.org.br/nfse.xsd", IsNullable = false)]
     public partial class CancelarNfseResposta
     {
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseErechim.Resources.Class.ListaMensagemRetorno))]
         public object Item { get; set; }
     }
     [System.Xml.Serialization.XmlType(Namespace = "http://www.abrasf.org.br/nfse.xsd")]
@@ -42,6 +43,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseErechim.Resou
     [System.Xml.Serialization.XmlRoot(Namespace = "http://www.abrasf.org.br/nfse.xsd", IsNullable = false)]
     public partial class ConsultarNfseFaixaResposta
     {
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseErechim.Resources.Class.ListaMensagemRetorno))]
         public object Item { get; set; }
     }
     [System.Xml.Serialization.XmlType(Namespace = "http://www.abrasf.org.br/nfse.xsd")]
@@ -61,6 +63,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseErechim.Resou
     [System.Xml.Serialization.XmlRoot(Namespace = "http://www.abrasf.org.br/nfse.xsd", IsNullable = false)]
     public partial class EnviarLoteRpsSincronoResposta
     {
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseErechim.Resources.Class.ListaMensagemRetorno))]
         public object Item { get; set; }
     }
     [System.Xml.Serialization.XmlType(Namespace = "http://www.abrasf.org.br/nfse.xsd")]

@@ -16,6 +16,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJoaoPessoa.Re
     [System.Xml.Serialization.XmlRoot(Namespace = "http://www.abrasf.org.br/nfse.xsd", IsNullable = false)]
     public partial class CancelarNfseResposta
     {
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJoaoPessoa.Resources.Class.ListaMensagemRetorno))]
         public object Item { get; set; }
     }
     [System.Xml.Serialization.XmlType(Namespace = "http://www.abrasf.org.br/nfse.xsd")]
@@ -29,6 +30,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJoaoPessoa.Re
     [System.Xml.Serialization.XmlRoot(Namespace = "http://www.abrasf.org.br/nfse.xsd", IsNullable = false)]
     public partial class ConsultarLoteRpsResposta
     {
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJoaoPessoa.Resources.Class.ListaMensagemRetorno))]
         public object Item { get; set; }
         public int Situacao { get; set; }
     }
@@ -59,6 +61,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJoaoPessoa.Re
     [System.Xml.Serialization.XmlRoot(Namespace = "http://www.abrasf.org.br/nfse.xsd", IsNullable = false)]
     public partial class EnviarLoteRpsResposta
     {
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJoaoPessoa.Resources.Class.ListaMensagemRetorno))]
         public object[] Items { get; set; }
     }
     [System.Xml.Serialization.XmlType(Namespace = "http://www.abrasf.org.br/nfse.xsd")]
@@ -84,8 +87,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJoaoPessoa.Re
     public partial class ListaMensagemRetornoMensagemRetorno
     {
         public string Codigo { get; set; }
-        public object Mensagem { get; set; }
-        public object Correcao { get; set; }
+        public string Mensagem { get; set; }
+        public string Correcao { get; set; }
     }
     [System.Xml.Serialization.XmlType(Namespace = "http://www.w3.org/2000/09/xmldsig#")]
     [System.Xml.Serialization.XmlRoot("Signature", Namespace = "http://www.w3.org/2000/09/xmldsig#", IsNullable = false)]

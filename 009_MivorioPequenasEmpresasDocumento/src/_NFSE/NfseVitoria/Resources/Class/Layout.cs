@@ -5,6 +5,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseVitoria.Resou
     [System.Xml.Serialization.XmlRoot(Namespace = "http://www.abrasf.org.br/nfse.xsd", IsNullable = false)]
     public partial class CancelarNfseResposta
     {
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseVitoria.Resources.Class.ListaMensagemRetorno))]
         public object Item { get; set; }
     }
     [System.Xml.Serialization.XmlType(Namespace = "http://www.abrasf.org.br/nfse.xsd")]
@@ -18,6 +19,9 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseVitoria.Resou
     [System.Xml.Serialization.XmlRoot(Namespace = "http://www.abrasf.org.br/nfse.xsd", IsNullable = false)]
     public partial class ConsultarLoteRpsResposta
     {
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseVitoria.Resources.Class.ListaMensagemRetorno))]
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetornoLote", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseVitoria.Resources.Class.ListaMensagemRetornoLote))]
+        [System.Xml.Serialization.XmlElement("ListaNfse", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseVitoria.Resources.Class.ConsultarLoteRpsRespostaListaNfse))]
         public object Item { get; set; }
     }
     [System.Xml.Serialization.XmlType(Namespace = "http://www.abrasf.org.br/nfse.xsd")]

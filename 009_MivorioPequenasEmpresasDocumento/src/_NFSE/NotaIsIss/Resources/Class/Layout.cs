@@ -10,6 +10,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaIsIss.Resourc
     }
     public partial class CancelarNfseResposta
     {
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaIsIss.Resources.Class.ListaMensagemRetorno))]
         public object Item { get; set; }
     }
     public partial class ConsultarLoteRpsEnvio
@@ -20,6 +21,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaIsIss.Resourc
     public partial class ConsultarLoteRpsResposta
     {
         public int Situacao { get; set; }
+        [System.Xml.Serialization.XmlElement("ListaNfse", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaIsIss.Resources.Class.ConsultarLoteRpsRespostaListaNfse))]
         public object Item { get; set; }
     }
     public partial class ConsultarLoteRpsRespostaListaNfse
@@ -62,8 +64,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaIsIss.Resourc
     public partial class ListaMensagemRetornoMensagemRetorno
     {
         public string Codigo { get; set; }
-        public object Mensagem { get; set; }
-        public object Correcao { get; set; }
+        public string Mensagem { get; set; }
+        public string Correcao { get; set; }
     }
     [System.Xml.Serialization.XmlType(Namespace = "http://www.w3.org/2000/09/xmldsig#")]
     [System.Xml.Serialization.XmlRoot("Signature", Namespace = "http://www.w3.org/2000/09/xmldsig#", IsNullable = false)]

@@ -16,6 +16,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaLegal.Resourc
     }
     public partial class CancelarNfseResposta
     {
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaLegal.Resources.Class.ListaMensagemRetorno))]
         public object Item { get; set; }
     }
     public partial class ConsultarLoteRpsEnvio
@@ -25,6 +26,9 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaLegal.Resourc
     }
     public partial class ConsultarLoteRpsResposta
     {
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaLegal.Resources.Class.ListaMensagemRetorno))]
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetornoLote", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaLegal.Resources.Class.ListaMensagemRetornoLote))]
+        [System.Xml.Serialization.XmlElement("ListaNfse", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaLegal.Resources.Class.ConsultarLoteRpsRespostaListaNfse))]
         public object Item { get; set; }
     }
     public partial class ConsultarLoteRpsRespostaListaNfse
@@ -39,6 +43,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaLegal.Resourc
     public partial class GerarNfseResposta
     {
         public string Protocolo { get; set; }
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaLegal.Resources.Class.ListaMensagemRetorno))]
         public object Item { get; set; }
     }
     public enum ItemChoiceType
@@ -64,8 +69,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaLegal.Resourc
     public partial class ListaMensagemRetornoMensagemRetorno
     {
         public string Codigo { get; set; }
-        public object Mensagem { get; set; }
-        public object Correcao { get; set; }
+        public string Mensagem { get; set; }
+        public string Correcao { get; set; }
     }
     public partial class RetCancelamento
     {

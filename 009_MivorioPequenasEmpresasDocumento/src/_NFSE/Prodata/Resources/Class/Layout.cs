@@ -39,6 +39,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Prodata.Resources
     }
     public partial class EnviarLoteRpsResposta
     {
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Prodata.Resources.Class.ListaMensagemRetorno))]
         public object[] Items { get; set; }
     }
     public enum ItemChoiceType

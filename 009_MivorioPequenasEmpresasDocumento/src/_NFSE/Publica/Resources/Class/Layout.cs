@@ -10,6 +10,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Publica.Resources
     }
     public partial class CancelarNfseResposta
     {
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Publica.Resources.Class.ListaMensagemRetorno))]
         public object Item { get; set; }
     }
     public partial class ConsultarLoteRpsEnvio
@@ -21,6 +22,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Publica.Resources
     }
     public partial class ConsultarLoteRpsResposta
     {
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Publica.Resources.Class.ListaMensagemRetorno))]
+        [System.Xml.Serialization.XmlElement("ListaNfse", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Publica.Resources.Class.ConsultarLoteRpsRespostaListaNfse))]
         public object Item { get; set; }
     }
     public partial class ConsultarLoteRpsRespostaListaNfse
@@ -180,8 +183,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Publica.Resources
     public partial class tcMensagemRetorno
     {
         public string Codigo { get; set; }
-        public object Mensagem { get; set; }
-        public object Correcao { get; set; }
+        public string Mensagem { get; set; }
+        public string Correcao { get; set; }
     }
     public partial class tcParcelas
     {
