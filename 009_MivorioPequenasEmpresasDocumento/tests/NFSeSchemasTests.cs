@@ -232,6 +232,19 @@ namespace MivorioPequenasEmpresasDocumento.Tests
             Assert.DoesNotContain(XmlUtils.GetXmlDocument(xml).GetElementsByTagName("*").Cast<System.Xml.XmlNode>(), n => n.LocalName.EndsWith("Specified"));
         }
 
+        /// <summary>O GIAP manda a nota do lote no elemento EmissaoNota do Nfse.</summary>
+        [Fact]
+        public void A_nota_do_GIAP_vai_como_EmissaoNota()
+        {
+            var provedor = Provedor("NotaNfseGiap");
+            MontarEnvio(provedor, Nota());
+            var xml = (string)typeof(NotaEletronicaServico).GetProperty("Xml", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(provedor);
+
+            var nota = XmlUtils.GetXmlDocument(xml).DocumentElement.ChildNodes.Cast<System.Xml.XmlNode>().Single();
+            Assert.Equal("EmissaoNota", nota.Name);
+            Assert.Equal("77", nota.Attributes["IdBloco"].Value);
+        }
+
         /// <summary>Joinville escolhe os elementos do contato do tomador pelos nomes que lhes dá (ItemsElementName).</summary>
         [Fact]
         public void O_contato_do_tomador_de_Joinville_vai_com_telefone_e_email()
