@@ -83,7 +83,8 @@ Partial Public Class frm_PesqPadrao
     ''' <summary>
     ''' Hands the current row back: Codigo_Pesquisado / codigos_Pesquisados, the caller's field named
     ''' by frm_Nome's suffix (frm_Clientes_Regiao: frm_Clientes.txt_Regiao, its description into
-    ''' lab_Regiao or lbl_Regiao) and SelecionarConcluido; a multi-selection goes through Multi_Selecao.
+    ''' lab_Regiao or lbl_Regiao; else the suffix without "_": DeclaracaoImportacaoView_Moeda: txtMoeda,
+    ''' lblMoeda) and SelecionarConcluido; a multi-selection goes through Multi_Selecao.
     ''' </summary>
     Private Sub Selecionar()
         Try
@@ -108,11 +109,13 @@ Partial Public Class frm_PesqPadrao
                 Where(Function(f) f IsNot Me AndAlso f.Name <> "" AndAlso Nome.StartsWith(f.Name)).
                 OrderByDescending(Function(f) f.Name.Length).FirstOrDefault()
             If Chamou IsNot Nothing AndAlso Nome.Length > Chamou.Name.Length Then
-                Dim Campo() As Control = Chamou.Controls.Find("txt" & Nome.Substring(Chamou.Name.Length), True)
+                Dim Sufixo As String = Nome.Substring(Chamou.Name.Length)
+                Dim Campo() As Control = Chamou.Controls.Find("txt" & Sufixo, True)
+                If Campo.Length = 0 Then Sufixo = Sufixo.Replace("_", "") : Campo = Chamou.Controls.Find("txt" & Sufixo, True)
                 If Campo.Length > 0 Then
                     Campo(0).Text = Cd
                     For Each Prefixo As String In {"lab", "lbl"}
-                        Dim Rotulos() As Control = Chamou.Controls.Find(Prefixo & Nome.Substring(Chamou.Name.Length), True)
+                        Dim Rotulos() As Control = Chamou.Controls.Find(Prefixo & Sufixo, True)
                         If Rotulos.Length > 0 Then Rotulos(0).Text = Ds : Exit For
                     Next
                     Provider_Erro(frm_Principal.ErrorProvider, Campo(0), "", ErrorIconAlignment.MiddleLeft)

@@ -1,0 +1,74 @@
+Imports System.ComponentModel
+Imports System.Reflection
+Imports System.Text.RegularExpressions
+Imports dalroLor
+
+''' <summary>
+''' Screens joined to the searches and checks they hand over to: the main window stands without its
+''' login (Tela_Teste.Principal_Sem_Login), the program's connection reaches a schema of this test. The
+''' program writes SQL Server's dialect: the test connection drops the NOLOCK hint and dbo, and reads
+''' TOP 0 as LIMIT 0.
+''' </summary>
+Public Class Ligacoes_Tests
+
+    Private Const Esquema As String = "t_ligacoes"
+
+    Private Shared Function Traducao(Sql As String) As String
+        Sql = Regex.Replace(Replace(Sql, " WITH (NOLOCK)", ""), "\bDBO\.", "", RegexOptions.IgnoreCase)
+        Return Regex.Replace(Sql, "^SELECT TOP 0 (.*)$", "SELECT $1 LIMIT 0", RegexOptions.IgnoreCase)
+    End Function
+
+    Private Shared Function No_Esquema(Tabelas As String, Acao As Action) As List(Of String)
+        Return Tela_Teste.Executar(
+            Sub()
+                Tela_Teste.Principal_Sem_Login()
+                ConexaoBd.CnBanco = New ADODB.Connection
+                ConexaoBd.CnBanco.Open(Tela_Teste.Conexao())
+                Tela_Teste.Traduzir_Comandos(ConexaoBd.CnBanco, AddressOf Traducao)
+                Try
+                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS " & Esquema & " CASCADE")
+                    ConexaoBd.CnBanco.Execute("CREATE SCHEMA " & Esquema)
+                    ConexaoBd.CnBanco.Execute("SET search_path TO " & Esquema)
+                    ConexaoBd.CnBanco.Execute(Tabelas)
+                    Acao()
+                Finally
+                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS " & Esquema & " CASCADE")
+                    ConexaoBd.CnBanco.Close()
+                    Tela_Teste.Definir_Principal(Nothing)
+                End Try
+            End Sub)
+    End Function
+
+    <Fact>
+    Public Sub Pesquisa_de_moeda_da_declaracao_de_importacao_devolve_codigo_e_descricao_aos_campos_da_tela()
+        Dim Mensagens = No_Esquema(
+            "CREATE TABLE SEL_PESQUISA_PERMISSOES_USUARIOS (DS_NOMEFORM VARCHAR(60), CD_CODUSUARIO INT, X_ACESSO BOOLEAN, X_INCLUIR BOOLEAN, X_ALTERAR BOOLEAN, X_EXCLUIR BOOLEAN); " &
+            "INSERT INTO SEL_PESQUISA_PERMISSOES_USUARIOS VALUES ('DeclaracaoImportacaoView', 0, TRUE, TRUE, TRUE, TRUE); " &
+            "CREATE TABLE SEL_FINANCEIRO_MOEDAS (CD_MOEDA INT, DS_MOEDA VARCHAR(40)); " &
+            "INSERT INTO SEL_FINANCEIRO_MOEDAS VALUES (2, 'DOLAR'), (3, 'EURO')",
+            Sub()
+                Variaveis.Codigo_Usuario = 0
+                Variaveis.Cod_Grupo_Usuario = ""
+                Variaveis.X_Permissoes_Usuario_por_Filial = False
+                Using Di As New DeclaracaoImportacaoView, Pesquisa As New frm_PesqPadrao
+                    ' Shown, the screen is among the open forms the search hands its choice to.
+                    Di.Show()
+                    ' btnMoeda_Click names the search after the screen's currency field; Centra_Pesquisa clears frm_Chamou.
+                    Variaveis.frm_Nome = Di.Name & "_Moeda"
+                    Variaveis.frm_Chamou = ""
+                    Pesquisa.Show()
+                    Dim Texto = Tela_Teste.Achar(Of TextBox)(Pesquisa, "txt_Texto")
+                    Texto.Text = "3"
+                    Tela_Teste.Levantar(Texto, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+                    Dim Grade = Tela_Teste.Achar(Of DataGridView)(Pesquisa, "dgv_Pesquisa")
+                    Assert.Equal(1, Grade.RowCount)
+                    Tela_Teste.Levantar(Grade, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+
+                    Assert.Equal("3", Tela_Teste.Achar(Of TextBox)(Di, "txtMoeda").Text)
+                    Assert.Equal("EURO", Tela_Teste.Achar(Of Label)(Di, "lblMoeda").Text)
+                End Using
+            End Sub)
+        Assert.Empty(Mensagens)
+    End Sub
+
+End Class
