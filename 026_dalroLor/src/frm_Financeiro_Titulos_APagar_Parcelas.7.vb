@@ -28,7 +28,7 @@ Partial Public Class frm_Financeiro_Titulos_APagar_Parcelas
                     .CursorLocation = 3
                 End With
 
-                Dim Comando As String = (ValidarFiliaisCarteira(txtCarteira.Text, False, True))
+                Dim Comando As String = (ValidarFiliaisCarteira(txtCarteira.Text, True, False))
 
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, , Tbl, Comando)
                 Comando = String.Empty

@@ -1,5 +1,4 @@
 Imports System.ComponentModel
-Imports System.Reflection
 Imports System.Text.RegularExpressions
 Imports dalroLor
 
@@ -69,6 +68,34 @@ Public Class Ligacoes_Tests
                 End Using
             End Sub)
         Assert.Empty(Mensagens)
+    End Sub
+
+    <Fact>
+    Public Sub Parcela_a_pagar_aceita_carteira_de_compra_e_recusa_carteira_de_venda()
+        Dim Rotulos As New List(Of String), Recusas As New List(Of Boolean)
+        Dim Mensagens = No_Esquema(
+            "CREATE TABLE TBL_FINANCEIRO_CARTEIRA (CD_CARTEIRA INT, DS_CARTEIRA VARCHAR(40), X_BAIXAR_PARCELA_DEVOLUCAO INT, X_ATIVO INT, X_SOMENTE_COMPRA INT, X_SOMENTE_VENDA INT); " &
+            "CREATE TABLE TBL_CARTEIRA_FILIAIS (CD_CARTEIRA INT, CD_FILIAL INT); " &
+            "INSERT INTO TBL_FINANCEIRO_CARTEIRA VALUES (3, 'PAGAMENTOS', 0, 1, 1, 0), (4, 'RECEBIMENTOS', 0, 1, 0, 1)",
+            Sub()
+                Variaveis.Codigo_Filial = 1
+                Using Tela As New frm_Financeiro_Titulos_APagar_Parcelas
+                    Tela.CreateControl()
+                    Dim Carteira = Tela_Teste.Achar(Of TextBox)(Tela, "txtCarteira")
+                    For Each Codigo In {"3", "4"}
+                        Variaveis.txt_DescCampo = ""
+                        Carteira.Text = Codigo
+                        Dim Saida As New CancelEventArgs
+                        Tela_Teste.Levantar(Carteira, "OnValidating", Saida)
+                        Recusas.Add(Saida.Cancel)
+                        Rotulos.Add(Tela_Teste.Achar(Of Label)(Tela, "lblCarteira").Text)
+                    Next
+                End Using
+            End Sub)
+        Assert.Empty(Mensagens)
+        ' The title's own purchase wallet (frm_Financeiro_Titulos_APagar asks X_SOMENTE_COMPRA) goes; a sale wallet does not.
+        Assert.Equal({False, True}, Recusas.ToArray())
+        Assert.Equal({"PAGAMENTOS", "PAGAMENTOS"}, Rotulos.ToArray())
     End Sub
 
 End Class
