@@ -5,8 +5,9 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
     ''' <summary>
     ''' The company's orders still to invoice (status not the finalization one) that match the
     ''' screen's filters (branches, clients, wallets, payment forms, sellers, order types ";" lists,
-    ''' issue dates and total range) go to the user's TMP_PEDIDOS_FATURAMENTO_AGRUPADO, unmarked, and
-    ''' the order grid is reloaded.
+    ''' issue dates and total range) go to the user's TMP_PEDIDOS_FATURAMENTO_AGRUPADO, unmarked, their
+    ''' clients with overdue receivables are marked (Valida_Pendencias_Cliente) and the order grid is
+    ''' reloaded.
     ''' </summary>
     Private Sub Get_Pedidos()
         Try
@@ -44,6 +45,7 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
                               "FROM DBO.SEL_PEDIDOS AS P LEFT JOIN DBO.TBL_TIPO_PEDIDO AS T ON T.CD_TIPO_PEDIDO = P.CD_TIPO_PEDIDO WHERE " & Filtro,
                               Valores.ToArray())
 
+            Call Valida_Pendencias_Cliente()
             Call Carrega_Grid_Pedidos()
 
             frm_Principal.st_Status.Text = "Pronto."

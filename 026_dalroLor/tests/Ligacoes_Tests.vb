@@ -98,4 +98,42 @@ Public Class Ligacoes_Tests
         Assert.Equal({"PAGAMENTOS", "PAGAMENTOS"}, Rotulos.ToArray())
     End Sub
 
+    <Fact>
+    Public Sub Pesquisa_do_faturamento_agrupado_marca_devedor_o_cliente_com_titulo_vencido()
+        Dim Pedidos As New List(Of String)
+        Dim Colunas As String = "CD_PEDIDO INT, CD_EMPRESA INT, CD_FILIAL INT, CD_CLIENTE INT, DS_CLIENTE VARCHAR(40), CD_CARTEIRA INT, DS_CARTEIRA VARCHAR(40), " &
+            "CD_FORMA_PAGAMENTO INT, DS_FORMA_PAGAMENTO VARCHAR(40), CD_TRANSPORTADOR INT, CD_TRANSPORTADOR_REDESPACHO INT, CD_VENDEDOR INT, CD_TIPO_PEDIDO INT, " &
+            "DT_EMISSAO DATE, VL_TOTAL NUMERIC(12,2), DS_OBS VARCHAR(40)"
+        Dim Titulos As String = "(CD_CLIENTE INT, DS_CLIENTE VARCHAR(40), NR_DOCUMENTO INT, NR_PARCELA INT, DT_VENCIMENTO DATE, VL_SALDO NUMERIC(12,2), X_BOLETO_AGRUPADO INT)"
+        No_Esquema(
+            "CREATE TABLE TBL_STATUS_GLOBAL (CD_STATUS INT, X_FINALIZACAO INT); " &
+            "CREATE TABLE TBL_TIPO_PEDIDO (CD_TIPO_PEDIDO INT, DS_TIPO_PEDIDO VARCHAR(40), NR_DESTINO_GERAR_NF INT, CD_TIPO_DOCUMENTO INT); " &
+            "CREATE TABLE SEL_PEDIDOS (" & Colunas & ", CD_STATUS INT); " &
+            "CREATE TABLE TMP_PEDIDOS_FATURAMENTO_AGRUPADO (CD_USUARIO INT, " & Colunas & ", NR_DESTINO_GERAR_NF INT, CD_TIPO_DOCUMENTO INT, X_FATURAR INT, DS_INADIMPLENTE VARCHAR(3)); " &
+            "CREATE TABLE TBL_ENTIDADES (CD_ENTIDADE INT, NR_DIAS_LIBERAR_VENDAS INT); " &
+            "CREATE TABLE TBL_EMPRESAS (CD_EMPRESA INT, NR_DIAS_LIBERAR_VENDAS INT); " &
+            "CREATE TABLE SEL_FINANCEIRO_TITULOS_ARECEBER_PESQUISA " & Titulos & "; " &
+            "CREATE TABLE SRE_FINANCEIRO_CHEQUES_RECEBIDOS_ARECEBER " & Titulos & "; " &
+            "INSERT INTO TBL_EMPRESAS VALUES (1, 5); " &
+            "INSERT INTO SEL_PEDIDOS (CD_PEDIDO, CD_EMPRESA, CD_FILIAL, CD_CLIENTE, DS_CLIENTE, DT_EMISSAO, VL_TOTAL, CD_STATUS) VALUES " &
+            "(1, 1, 1, 10, 'DEVEDOR', CURRENT_DATE, 100, 1), (2, 1, 1, 11, 'EM DIA', CURRENT_DATE, 50, 1); " &
+            "INSERT INTO SEL_FINANCEIRO_TITULOS_ARECEBER_PESQUISA VALUES (10, 'DEVEDOR', 7, 1, CURRENT_DATE - 30, 80, 0), (11, 'EM DIA', 8, 1, CURRENT_DATE + 30, 50, 0)",
+            Sub()
+                Variaveis.Codigo_Usuario = 1
+                Variaveis.Codigo_Empresa = 1
+                Variaveis.Dt_Servidor_Login = Date.Today.ToShortDateString()
+                Using Tela As New frm_Pedidos_Faturamento_Agrupado
+                    Tela.CreateControl()
+                    Tela_Teste.Levantar(Tela, "OnKeyDown", New KeyEventArgs(CType(Variaveis.Cd_Pesquisar, Keys)))
+                End Using
+                Dim Linhas = ConexaoBd.CnBanco.Execute("SELECT CD_PEDIDO || ':' || COALESCE(DS_INADIMPLENTE, '') AS DS FROM TMP_PEDIDOS_FATURAMENTO_AGRUPADO ORDER BY CD_PEDIDO")
+                Do While Not Linhas.EOF
+                    Pedidos.Add(CStr(Linhas.Fields("DS").Value))
+                    Linhas.MoveNext()
+                Loop
+            End Sub)
+        ' Five days after its due date (TBL_EMPRESAS) the client's open receivable makes it a debtor.
+        Assert.Equal({"1:SIM", "2:"}, Pedidos.ToArray())
+    End Sub
+
 End Class
