@@ -6,9 +6,11 @@ Partial Public Class frm_PesqEntidades
     ''' <summary>
     ''' Hands the chosen entity back as the other search screens do: Codigo_Pesquisado (a
     ''' registration screen loads it), codigos_Pesquisados, SelecionarConcluido, and the caller's
-    ''' field: the one frm_Nome's suffix names (frm_Filial_Contador: txt_Contador), else the text box
-    ''' of the button the search was opened from (btn_Entidade: txt_Entidade), its name into lab_ or
-    ''' lbl_. Several rows (report filters) go as "1;5;7" with "SELEÇÃO MULTIPLA".
+    ''' field: the one frm_Nome's suffix names (frm_Filial_Contador: txt_Contador, or without "_":
+    ''' DeclaracaoImportacaoView_Fornecedor: txtFornecedor), else the text box
+    ''' of the button the search was opened from (btn_Entidade: txt_Entidade) or the text box it was
+    ''' opened from with the search key, its name into lab_ or lbl_. Several rows (report filters) go
+    ''' as "1;5;7" with "SELEÇÃO MULTIPLA".
     ''' </summary>
     Private Sub Selecionar()
         Try
@@ -39,6 +41,7 @@ Partial Public Class frm_PesqEntidades
                 Dim Campo As Control = Nothing
                 If Sufixo <> "" Then
                     Dim Achados() As Control = Chamou.Controls.Find("txt" & Sufixo, True)
+                    If Achados.Length = 0 Then Achados = Chamou.Controls.Find("txt" & Sufixo.Replace("_", ""), True)
                     If Achados.Length > 0 Then Campo = Achados(0)
                 Else
                     Dim Ativo As Control = Chamou.ActiveControl
@@ -48,6 +51,8 @@ Partial Public Class frm_PesqEntidades
                     If Ativo IsNot Nothing AndAlso Ativo.Name.StartsWith("btn", StringComparison.OrdinalIgnoreCase) Then
                         Dim Achados() As Control = Chamou.Controls.Find("txt" & Ativo.Name.Substring(3), True)
                         If Achados.Length > 0 Then Campo = Achados(0)
+                    ElseIf TypeOf Ativo Is TextBox AndAlso Ativo.Name.StartsWith("txt", StringComparison.OrdinalIgnoreCase) Then
+                        Campo = Ativo
                     End If
                 End If
 

@@ -71,6 +71,43 @@ Public Class Ligacoes_Tests
     End Sub
 
     <Fact>
+    Public Sub Pesquisa_de_entidades_devolve_o_fornecedor_ao_campo_da_declaracao_de_importacao()
+        Dim Devolvidos As New List(Of String)
+        Dim Mensagens = No_Esquema(
+            "CREATE TABLE SEL_PESQUISA_PERMISSOES_USUARIOS (DS_NOMEFORM VARCHAR(60), CD_CODUSUARIO INT, X_ACESSO BOOLEAN, X_INCLUIR BOOLEAN, X_ALTERAR BOOLEAN, X_EXCLUIR BOOLEAN); " &
+            "INSERT INTO SEL_PESQUISA_PERMISSOES_USUARIOS VALUES ('DeclaracaoImportacaoView', 0, TRUE, TRUE, TRUE, TRUE)",
+            Sub()
+                Variaveis.Codigo_Usuario = 0
+                Variaveis.Cod_Grupo_Usuario = ""
+                Variaveis.X_Permissoes_Usuario_por_Filial = False
+                Using Di As New DeclaracaoImportacaoView
+                    Di.Show()
+                    Dim Fornecedor = Tela_Teste.Achar(Of TextBox)(Di, "txtFornecedor")
+                    Dim Linhas As New DataTable
+                    Linhas.Columns.Add("CD_ENTIDADE", GetType(Integer))
+                    Linhas.Columns.Add("DS_ENTIDADE", GetType(String))
+                    Linhas.Rows.Add(5, "FORNECEDOR CINCO")
+                    ' btnFornecedor_Click names the search after the field; a caller passing only its name
+                    ' gets the choice in the text box the search key was pressed in.
+                    For Each Nome In {Di.Name & "_Fornecedor", Di.Name}
+                        Fornecedor.Text = ""
+                        Di.ActiveControl = Fornecedor
+                        Variaveis.frm_Nome = Nome
+                        Using Pesquisa As New frm_PesqEntidades
+                            Pesquisa.CreateControl()
+                            Dim Grade = Tela_Teste.Achar(Of DataGridView)(Pesquisa, "dgv_Pesquisa")
+                            Grade.DataSource = Linhas
+                            Tela_Teste.Levantar(Grade, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+                        End Using
+                        Devolvidos.Add(Fornecedor.Text & " " & Tela_Teste.Achar(Of Label)(Di, "lblFornecedor").Text)
+                    Next
+                End Using
+            End Sub)
+        Assert.Empty(Mensagens)
+        Assert.Equal({"5 FORNECEDOR CINCO", "5 FORNECEDOR CINCO"}, Devolvidos.ToArray())
+    End Sub
+
+    <Fact>
     Public Sub Parcela_a_pagar_aceita_carteira_de_compra_e_recusa_carteira_de_venda()
         Dim Rotulos As New List(Of String), Recusas As New List(Of Boolean)
         Dim Mensagens = No_Esquema(
