@@ -132,6 +132,25 @@ namespace MivorioPequenasEmpresasDocumento.Tests
         }
 
         [Fact]
+        public void Um_CTe_do_Simples_Nacional_leva_o_ICMSSN()
+        {
+            using (var servidor = new SefazCteApiServer())
+            {
+                var conhecimento = Conhecimento();
+                conhecimento.Impostos = new Impostos
+                {
+                    ICMSTributado = new ICMSTributado { CST = CST.Outros }, ICMSBaseReduzida = new ICMSBaseReduzida(), ICMSIsento = new ICMSIsento(), ICMSRetido = new ICMSRetido(),
+                    ICMSOutros = new ICMSOutros(), ICMSOutrasUF = new ICMSOutrasUF(), ICMSSimples = new ICMSSimplesNacional { IndicadorSimplesNacional = true }
+                };
+
+                Assert.Single(Cliente(servidor).TransmitirConhecimento(conhecimento).Protocolos);
+
+                System.Xml.Linq.XNamespace c = Cte;
+                Assert.Equal("1", System.Xml.Linq.XDocument.Parse(servidor.Recebidos.First()).Descendants(c + "ICMSSN").Single().Element(c + "indSN").Value);
+            }
+        }
+
+        [Fact]
         public void Um_CTe_recusado_vem_com_o_motivo_e_sem_protocolo()
         {
             using (var servidor = new SefazCteApiServer())

@@ -896,7 +896,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Ev
             else if (cteTransmitir.Impostos.ICMSSimples.IndicadorSimplesNacional == true)
             {
                 var sn = new TImpICMSSN();
-                tImp.Item = sn.indSN;
+                tImp.Item = sn;
             }
 
             // vTotTrib is always written, even when it is 0.00.
