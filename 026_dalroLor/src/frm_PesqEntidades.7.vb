@@ -8,9 +8,8 @@ Partial Public Class frm_PesqEntidades
     ''' registration screen loads it), codigos_Pesquisados, SelecionarConcluido, and the caller's
     ''' field: the one frm_Nome's suffix names (frm_Filial_Contador: txt_Contador, or without "_":
     ''' DeclaracaoImportacaoView_Fornecedor: txtFornecedor), else the text box
-    ''' of the button the search was opened from (btn_Entidade: txt_Entidade) or the text box it was
-    ''' opened from with the search key, its name into lab_ or lbl_. Several rows (report filters) go
-    ''' as "1;5;7" with "SELEÇÃO MULTIPLA".
+    ''' of the button the search was opened from (btn_Entidade: txt_Entidade), its name into lab_ or
+    ''' lbl_. Several rows (report filters) go as "1;5;7" with "SELEÇÃO MULTIPLA".
     ''' </summary>
     Private Sub Selecionar()
         Try
@@ -51,8 +50,6 @@ Partial Public Class frm_PesqEntidades
                     If Ativo IsNot Nothing AndAlso Ativo.Name.StartsWith("btn", StringComparison.OrdinalIgnoreCase) Then
                         Dim Achados() As Control = Chamou.Controls.Find("txt" & Ativo.Name.Substring(3), True)
                         If Achados.Length > 0 Then Campo = Achados(0)
-                    ElseIf TypeOf Ativo Is TextBox AndAlso Ativo.Name.StartsWith("txt", StringComparison.OrdinalIgnoreCase) Then
-                        Campo = Ativo
                     End If
                 End If
 

@@ -72,7 +72,6 @@ Public Class Ligacoes_Tests
 
     <Fact>
     Public Sub Pesquisa_de_entidades_devolve_o_fornecedor_ao_campo_da_declaracao_de_importacao()
-        Dim Devolvidos As New List(Of String)
         Dim Mensagens = No_Esquema(
             "CREATE TABLE SEL_PESQUISA_PERMISSOES_USUARIOS (DS_NOMEFORM VARCHAR(60), CD_CODUSUARIO INT, X_ACESSO BOOLEAN, X_INCLUIR BOOLEAN, X_ALTERAR BOOLEAN, X_EXCLUIR BOOLEAN); " &
             "INSERT INTO SEL_PESQUISA_PERMISSOES_USUARIOS VALUES ('DeclaracaoImportacaoView', 0, TRUE, TRUE, TRUE, TRUE)",
@@ -80,31 +79,24 @@ Public Class Ligacoes_Tests
                 Variaveis.Codigo_Usuario = 0
                 Variaveis.Cod_Grupo_Usuario = ""
                 Variaveis.X_Permissoes_Usuario_por_Filial = False
-                Using Di As New DeclaracaoImportacaoView
+                Using Di As New DeclaracaoImportacaoView, Pesquisa As New frm_PesqEntidades
                     Di.Show()
-                    Dim Fornecedor = Tela_Teste.Achar(Of TextBox)(Di, "txtFornecedor")
+                    ' btnFornecedor_Click names the search after the screen's supplier field.
+                    Variaveis.frm_Nome = Di.Name & "_Fornecedor"
+                    Pesquisa.CreateControl()
                     Dim Linhas As New DataTable
                     Linhas.Columns.Add("CD_ENTIDADE", GetType(Integer))
                     Linhas.Columns.Add("DS_ENTIDADE", GetType(String))
                     Linhas.Rows.Add(5, "FORNECEDOR CINCO")
-                    ' btnFornecedor_Click names the search after the field; a caller passing only its name
-                    ' gets the choice in the text box the search key was pressed in.
-                    For Each Nome In {Di.Name & "_Fornecedor", Di.Name}
-                        Fornecedor.Text = ""
-                        Di.ActiveControl = Fornecedor
-                        Variaveis.frm_Nome = Nome
-                        Using Pesquisa As New frm_PesqEntidades
-                            Pesquisa.CreateControl()
-                            Dim Grade = Tela_Teste.Achar(Of DataGridView)(Pesquisa, "dgv_Pesquisa")
-                            Grade.DataSource = Linhas
-                            Tela_Teste.Levantar(Grade, "OnKeyDown", New KeyEventArgs(Keys.Enter))
-                        End Using
-                        Devolvidos.Add(Fornecedor.Text & " " & Tela_Teste.Achar(Of Label)(Di, "lblFornecedor").Text)
-                    Next
+                    Dim Grade = Tela_Teste.Achar(Of DataGridView)(Pesquisa, "dgv_Pesquisa")
+                    Grade.DataSource = Linhas
+                    Tela_Teste.Levantar(Grade, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+
+                    Assert.Equal("5", Tela_Teste.Achar(Of TextBox)(Di, "txtFornecedor").Text)
+                    Assert.Equal("FORNECEDOR CINCO", Tela_Teste.Achar(Of Label)(Di, "lblFornecedor").Text)
                 End Using
             End Sub)
         Assert.Empty(Mensagens)
-        Assert.Equal({"5 FORNECEDOR CINCO", "5 FORNECEDOR CINCO"}, Devolvidos.ToArray())
     End Sub
 
     <Fact>
