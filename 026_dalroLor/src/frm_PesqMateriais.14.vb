@@ -6,7 +6,7 @@ Partial Public Class frm_PesqMateriais
     ''' <summary>
     ''' Hands the chosen product back. Several selected rows go through Multi_Selecao; report
     ''' screens ("frm_Rel_...") through Selecionar_Relatorios. Otherwise the code is left in
-    ''' Codigo_Pesquisado (with SelecionouRegistroPesquisa) and written into the calling screen,
+    ''' Codigo_Pesquisado and codigos_Pesquisados (with SelecionouRegistroPesquisa) and written into the calling screen,
     ''' found by frm_Nome, which callers set to their own name, optionally followed by a suffix
     ''' naming the field ("frm_X_Substituto" fills txt_Produto_Substituto or txt_Substituto);
     ''' without a suffix the field is txt_Produto. The description goes to the matching lbl_.
@@ -25,7 +25,7 @@ Partial Public Class frm_PesqMateriais
             Dim descricao As String = Convert.ToString(dgv_Pesquisa.CurrentRow.Cells("DS_MATERIAL").Value)
 
             Codigo_Pesquisado = CLng(codigo)
-            codigos_Pesquisados = ""
+            codigos_Pesquisados = CStr(codigo)
             SelecionouRegistroPesquisa = True
 
             If Mid(frm_Chamou, 1, 8) = "frm_Rel_" Then

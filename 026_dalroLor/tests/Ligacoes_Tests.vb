@@ -165,4 +165,38 @@ Public Class Ligacoes_Tests
         Assert.Equal({"1:SIM", "2:"}, Pedidos.ToArray())
     End Sub
 
+    ''' <summary>
+    ''' The product search as the user ends it: its grid holds the product found (CD_MATERIAL 7, PARAFUSO)
+    ''' and Enter is pressed on it. Before that the caller has set frm_Nome, and Centra_Pesquisa has cleared
+    ''' frm_Chamou, which the search's Load sets to frm_Nome.
+    ''' </summary>
+    Private Shared Sub Escolher_Produto(Nome As String)
+        Variaveis.frm_Nome = Nome
+        Variaveis.frm_Chamou = Nome
+        Dim Linhas As New DataTable
+        Linhas.Columns.Add("CD_MATERIAL", GetType(Integer))
+        Linhas.Columns.Add("DS_MATERIAL", GetType(String))
+        Linhas.Rows.Add(7, "PARAFUSO")
+        Using Pesquisa As New frm_PesqMateriais
+            Pesquisa.CreateControl()
+            Dim Grade = Tela_Teste.Achar(Of DataGridView)(Pesquisa, "dgv_Pesquisa")
+            Grade.DataSource = Linhas
+            Tela_Teste.Levantar(Grade, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Pesquisa_de_produtos_devolve_o_codigo_que_o_relatorio_geral_de_compras_le_em_codigos_pesquisados()
+        Dim Mensagens = No_Esquema("SELECT 1",
+            Sub()
+                ' btnProduto_Click names the search after the screen and, when it closes, puts
+                ' codigos_Pesquisados into txtProduto.
+                Variaveis.codigos_Pesquisados = ""
+                Escolher_Produto("frmRelatorioGeralCompras")
+                Assert.True(Variaveis.SelecionouRegistroPesquisa)
+                Assert.Equal("7", Variaveis.codigos_Pesquisados)
+            End Sub)
+        Assert.Empty(Mensagens)
+    End Sub
+
 End Class
