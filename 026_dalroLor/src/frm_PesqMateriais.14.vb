@@ -4,10 +4,10 @@ Partial Public Class frm_PesqMateriais
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Hands the chosen product back. Several selected rows go through Multi_Selecao; report
-    ''' screens ("frm_Rel_...") through Selecionar_Relatorios. Otherwise the code is left in
-    ''' Codigo_Pesquisado and codigos_Pesquisados (with SelecionouRegistroPesquisa) and written into the calling screen,
-    ''' found by frm_Nome, which callers set to their own name, optionally followed by a suffix
+    ''' Hands the chosen product back. Several selected rows go through Multi_Selecao. Otherwise the
+    ''' code is left in Codigo_Pesquisado and codigos_Pesquisados (with SelecionouRegistroPesquisa) and
+    ''' written into the calling screen, report screens too (the field Selecionar_Relatorios looks for
+    ''' is cleared once this form is shown), found by frm_Nome, which callers set to their own name, optionally followed by a suffix
     ''' naming the field ("frm_X_Substituto" fills txt_Produto_Substituto or txt_Substituto);
     ''' without a suffix the field is txt_Produto. The description goes to the matching lbl_.
     ''' </summary>
@@ -28,11 +28,7 @@ Partial Public Class frm_PesqMateriais
             codigos_Pesquisados = CStr(codigo)
             SelecionouRegistroPesquisa = True
 
-            If Mid(frm_Chamou, 1, 8) = "frm_Rel_" Then
-                Call Selecionar_Relatorios()
-            Else
-                Preencher_Chamador(CStr(codigo), descricao)
-            End If
+            Preencher_Chamador(CStr(codigo), descricao)
 
             Me.Close()
         Catch ex As Exception

@@ -199,4 +199,21 @@ Public Class Ligacoes_Tests
         Assert.Empty(Mensagens)
     End Sub
 
+    <Fact>
+    Public Sub Pesquisa_de_produtos_devolve_o_produto_ao_relatorio_fiscal()
+        Dim Devolvido As String = ""
+        Dim Mensagens = No_Esquema("SELECT 1",
+            Sub()
+                Using Relatorio As New frm_Rel_Fiscal
+                    Relatorio.Show()
+                    ' btn_Produto_Click: frm_Nome = Mid(Me.Name, 1, 14).
+                    Escolher_Produto(Mid(Relatorio.Name, 1, 14))
+                    Devolvido = Tela_Teste.Achar(Of TextBox)(Relatorio, "txt_Produto").Text & " " & Tela_Teste.Achar(Of Label)(Relatorio, "lbl_Produto").Text
+                End Using
+            End Sub)
+        ' The screen's own Load meets a schema without its tables; the search itself reports nothing.
+        Assert.DoesNotContain(Mensagens, Function(m) m.Contains("_Pesq"))
+        Assert.Equal("7 PARAFUSO", Devolvido)
+    End Sub
+
 End Class
