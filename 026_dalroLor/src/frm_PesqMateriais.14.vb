@@ -9,7 +9,8 @@ Partial Public Class frm_PesqMateriais
     ''' written into the calling screen, report screens too (the field Selecionar_Relatorios looks for
     ''' is cleared once this form is shown), found by frm_Nome, which callers set to their own name, optionally followed by a suffix
     ''' naming the field ("frm_X_Substituto" fills txt_Produto_Substituto or txt_Substituto);
-    ''' without a suffix the field is txt_Produto. The description goes to the matching lbl_.
+    ''' without a suffix the field is txt_Produto; else the text box of the button the search was
+    ''' opened from (btn_Equipamento: txt_Equipamento). The description goes to the matching lbl_.
     ''' </summary>
     Private Sub Selecionar()
         Try
@@ -58,9 +59,17 @@ Partial Public Class frm_PesqMateriais
         Next
         If chamador Is Nothing Then Exit Sub
 
+        ' Where neither the suffix nor the usual names give a field, the button the search was opened
+        ' from names it (btn_Equipamento: txt_Equipamento; btn_ProdutoFichaTecnica: txt_ProdutoFichaTecnica).
+        Dim ativo As Control = chamador.ActiveControl
+        Do While TypeOf ativo Is ContainerControl AndAlso CType(ativo, ContainerControl).ActiveControl IsNot Nothing
+            ativo = CType(ativo, ContainerControl).ActiveControl
+        Loop
+        Dim doBotao As String = If(ativo IsNot Nothing AndAlso ativo.Name.StartsWith("btn", StringComparison.OrdinalIgnoreCase), "txt" & ativo.Name.Substring(3), "txt_Produto")
+
         Dim candidatos As New List(Of String)
-        If sufixo <> "" Then candidatos.AddRange({"txt_Produto" & sufixo, "txt" & sufixo})
-        candidatos.AddRange({"txt_Produto", "txtProduto", "txt_Material"})
+        If sufixo <> "" Then candidatos.AddRange({"txt_Produto" & sufixo, "txt" & sufixo, doBotao})
+        candidatos.AddRange({"txt_Produto", "txtProduto", "txt_Material", doBotao})
 
         For Each candidato As String In candidatos
             Dim campo As Control = chamador.Controls.Find(candidato, True).FirstOrDefault()

@@ -216,4 +216,22 @@ Public Class Ligacoes_Tests
         Assert.Equal("7 PARAFUSO", Devolvido)
     End Sub
 
+    <Fact>
+    Public Sub Pesquisa_de_produtos_aberta_pelo_botao_do_equipamento_devolve_o_equipamento()
+        Dim Devolvido As String = ""
+        Dim Mensagens = No_Esquema("SELECT 1",
+            Sub()
+                Using Tela As New frm_Entidades_Equipamentos
+                    Tela.Show()
+                    ' btn_Equipamento_Click: the button has the focus, frm_Nome = Me.Name.
+                    Tela.ActiveControl = Tela_Teste.Achar(Of Button)(Tela, "btn_Equipamento")
+                    Escolher_Produto(Tela.Name)
+                    Devolvido = Tela_Teste.Achar(Of TextBox)(Tela, "txt_Equipamento").Text & " " & Tela_Teste.Achar(Of Label)(Tela, "lbl_Equipamento").Text
+                End Using
+            End Sub)
+        ' The screen's own Load meets a schema without its tables; the search itself reports nothing.
+        Assert.DoesNotContain(Mensagens, Function(m) m.Contains("_Pesq"))
+        Assert.Equal("7 PARAFUSO", Devolvido)
+    End Sub
+
 End Class
