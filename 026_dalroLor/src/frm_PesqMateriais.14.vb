@@ -10,7 +10,8 @@ Partial Public Class frm_PesqMateriais
     ''' is cleared once this form is shown), found by frm_Nome, which callers set to their own name, optionally followed by a suffix
     ''' naming the field ("frm_X_Substituto" fills txt_Produto_Substituto or txt_Substituto);
     ''' without a suffix the field is txt_Produto; else the text box of the button the search was
-    ''' opened from (btn_Equipamento: txt_Equipamento). The description goes to the matching lbl_.
+    ''' opened from (btn_Equipamento: txt_Equipamento). The description goes to the matching lbl_,
+    ''' and the screen's X_Retornou_Pesquisa_Produto is set.
     ''' </summary>
     Private Sub Selecionar()
         Try
@@ -58,6 +59,11 @@ Partial Public Class frm_PesqMateriais
             End If
         Next
         If chamador Is Nothing Then Exit Sub
+
+        ' The screen's own flag that a product came back, which it clears before the search and
+        ' reads after it (frm_Pedidos_Balcao, frm_Pre_Venda_Itens, frm_Requisicao_Simplificada...).
+        Dim retornou As FieldInfo = chamador.GetType().GetField("X_Retornou_Pesquisa_Produto")
+        If retornou IsNot Nothing Then retornou.SetValue(chamador, True)
 
         ' Where neither the suffix nor the usual names give a field, the button the search was opened
         ' from names it (btn_Equipamento: txt_Equipamento; btn_ProdutoFichaTecnica: txt_ProdutoFichaTecnica).

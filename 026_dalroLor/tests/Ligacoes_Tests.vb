@@ -234,4 +234,25 @@ Public Class Ligacoes_Tests
         Assert.Equal("7 PARAFUSO", Devolvido)
     End Sub
 
+    <Fact>
+    Public Sub Pesquisa_de_produtos_avisa_a_requisicao_que_um_produto_voltou()
+        Dim Voltou As Boolean = False
+        Dim Produto As String = ""
+        Dim Mensagens = No_Esquema("SELECT 1",
+            Sub()
+                Using Tela As New frm_Requisicao_Simplificada
+                    Tela.Show()
+                    ' btn_Produto_Click clears the flag before the search and leaves when it is still False.
+                    Tela.X_Retornou_Pesquisa_Produto = False
+                    Escolher_Produto(Tela.Name)
+                    Voltou = Tela.X_Retornou_Pesquisa_Produto
+                    Produto = Tela_Teste.Achar(Of TextBox)(Tela, "txt_Produto").Text
+                End Using
+            End Sub)
+        ' The screen's own Load meets a schema without its tables; the search itself reports nothing.
+        Assert.DoesNotContain(Mensagens, Function(m) m.Contains("_Pesq"))
+        Assert.True(Voltou)
+        Assert.Equal("7", Produto)
+    End Sub
+
 End Class
