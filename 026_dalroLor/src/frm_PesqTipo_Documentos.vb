@@ -1,8 +1,8 @@
 ''' <summary>
 ''' Search of the document types (SEL_TIPO_DOCUMENTOS). The chosen type goes back to the screen
 ''' named in frm_Nome (its txt_TipoDoc and lbl_TipoDoc, or the pair of the key's suffix), to the
-''' registration of document types through Codigo_Pesquisado, to a caller that kept its name
-''' (frm_Chamou) through codigos_Pesquisados, and to whoever listens to SelecionarConcluido.
+''' registration of document types through Codigo_Pesquisado, to every caller through
+''' codigos_Pesquisados, and to whoever listens to SelecionarConcluido.
 ''' </summary>
 Public Class frm_PesqTipo_Documentos
 
@@ -87,8 +87,8 @@ Public Class frm_PesqTipo_Documentos
                     Preencher(frm_Materiais_Atualiza_Estoque_Minimo_Filial.txt_TipoDoc, frm_Materiais_Atualiza_Estoque_Minimo_Filial.lbl_TipoDoc, Cd, Ds)
             End Select
 
-            ' A caller that kept its own name (Centra_Pesquisa with manterNomeForm) reads the code afterwards.
-            If frm_Chamou = "frmManutencaoTabelasContabeis" Then codigos_Pesquisados = Cd
+            ' Callers that read the code afterwards (frmManutencaoTabelasContabeis, frmRelatorioGeralCompras).
+            codigos_Pesquisados = Cd
 
             SelecionouRegistroPesquisa = True
             RaiseEvent SelecionarConcluido(New Dictionary(Of String, String) From {{"cod", Cd}, {"desc", Ds}})

@@ -255,4 +255,32 @@ Public Class Ligacoes_Tests
         Assert.Equal("7", Produto)
     End Sub
 
+    ''' <summary>The document type search as the user ends it: type 4 (VENDA) in its grid and Selecionar.</summary>
+    Private Shared Sub Escolher_Tipo_Documento(Nome As String)
+        Variaveis.frm_Nome = Nome
+        Dim Linhas As New DataTable
+        Linhas.Columns.Add("CD_TIPODOCUMENTO", GetType(Integer))
+        Linhas.Columns.Add("DS_TIPODOCUMENTO", GetType(String))
+        Linhas.Rows.Add(4, "VENDA")
+        Using Pesquisa As New frm_PesqTipo_Documentos
+            Pesquisa.CreateControl()
+            Dim Grade = Tela_Teste.Achar(Of DataGridView)(Pesquisa, "dgv_Pesquisa")
+            Grade.DataSource = Linhas
+            Tela_Teste.Achar(Of ToolStrip)(Pesquisa, "bar_Menu").Items("btn_Selecionar").PerformClick()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Pesquisa_de_tipos_de_documento_devolve_o_codigo_que_o_relatorio_geral_de_compras_le_em_codigos_pesquisados()
+        Dim Mensagens = No_Esquema("SELECT 1",
+            Sub()
+                ' btnTipoDocumento_Click: frm_Nome = Me.Name; afterwards txtTipoDocumento = codigos_Pesquisados.
+                Variaveis.codigos_Pesquisados = ""
+                Escolher_Tipo_Documento("frmRelatorioGeralCompras")
+                Assert.True(Variaveis.SelecionouRegistroPesquisa)
+                Assert.Equal("4", Variaveis.codigos_Pesquisados)
+            End Sub)
+        Assert.Empty(Mensagens)
+    End Sub
+
 End Class
