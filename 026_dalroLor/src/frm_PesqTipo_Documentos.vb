@@ -85,6 +85,11 @@ Public Class frm_PesqTipo_Documentos
                     Preencher(frm_CME.txt_TipoDoc, frm_CME.lbl_TipoDoc, Cd, Ds)
                 Case "frm_Materiais_Atualiza_Estoque_Minimo_Filial"
                     Preencher(frm_Materiais_Atualiza_Estoque_Minimo_Filial.txt_TipoDoc, frm_Materiais_Atualiza_Estoque_Minimo_Filial.lbl_TipoDoc, Cd, Ds)
+                Case Else
+                    ' Any other open screen frm_Nome names has the same pair (frm_Outras_Notas, frm_Importar_NFCe).
+                    Dim Chamou As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f IsNot Me AndAlso f.Name = frm_Nome)
+                    Dim Campo() As Control = If(Chamou Is Nothing, New Control() {}, Chamou.Controls.Find("txt_TipoDoc", True))
+                    If Campo.Length > 0 Then Preencher(CType(Campo(0), TextBox), CType(Chamou.Controls.Find("lbl_TipoDoc", True)(0), Label), Cd, Ds)
             End Select
 
             ' Callers that read the code afterwards (frmManutencaoTabelasContabeis, frmRelatorioGeralCompras).

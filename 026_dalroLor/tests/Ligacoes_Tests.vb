@@ -283,4 +283,21 @@ Public Class Ligacoes_Tests
         Assert.Empty(Mensagens)
     End Sub
 
+    <Fact>
+    Public Sub Pesquisa_de_tipos_de_documento_devolve_o_tipo_a_importacao_de_nfce()
+        Dim Devolvido As String = ""
+        Dim Mensagens = No_Esquema("SELECT 1",
+            Sub()
+                Using Tela As New frm_Importar_NFCe
+                    Tela.Show()
+                    ' btn_TipoDoc_Click: frm_Nome = Me.Name.
+                    Escolher_Tipo_Documento(Tela.Name)
+                    Devolvido = Tela_Teste.Achar(Of TextBox)(Tela, "txt_TipoDoc").Text & " " & Tela_Teste.Achar(Of Label)(Tela, "lbl_TipoDoc").Text
+                End Using
+            End Sub)
+        ' The screen's own Load meets a schema without its tables; the search itself reports nothing.
+        Assert.DoesNotContain(Mensagens, Function(m) m.Contains("_Pesq"))
+        Assert.Equal("4 VENDA", Devolvido)
+    End Sub
+
 End Class
