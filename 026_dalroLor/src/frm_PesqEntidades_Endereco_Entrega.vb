@@ -2,9 +2,10 @@ Imports System.Reflection
 
 ''' <summary>
 ''' Search of the delivery addresses of an entity (SEL_ENTIDADES_ENDERECO_ENTREGA). The entity is
-''' the one typed on the screen that opened the search (frm_Nome or frm_Chamou): its customer,
-''' entity or supplier box. The row chosen (double click, Enter or Selecionar) gives its item as
-''' Codigo_Pesquisado and Variaveis.ItemEnderecoEntrega; closing without a choice leaves them empty.
+''' the one typed on the screen that opened the search (frm_Nome, frm_Chamou or the main window's
+''' active screen): its customer, entity or supplier box. The row chosen (double click, Enter or
+''' Selecionar) gives its item as Codigo_Pesquisado and Variaveis.ItemEnderecoEntrega; closing
+''' without a choice leaves them empty.
 ''' </summary>
 Public Class frm_PesqEntidades_Endereco_Entrega
     Inherits System.Windows.Forms.Form
@@ -27,9 +28,11 @@ Public Class frm_PesqEntidades_Endereco_Entrega
 
     ''' <summary>The entity code typed on the calling screen; 0 when none is found.</summary>
     Private Function Entidade_Chamador() As Long
-        For Each Nome As String In {frm_Nome, frm_Chamou}
-            If String.IsNullOrEmpty(Nome) Then Continue For
-            Dim Chamador As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Name = Nome)
+        ' Centra_Pesquisa clears frm_Chamou, so a screen that named itself there (frm_NotaFiscal_Entrada,
+        ' frm_Outras_Notas, frm_Notas_Faturamento) is found as the main window's active screen.
+        Dim Chamadores = From Nome In {frm_Nome, frm_Chamou} Where Not String.IsNullOrEmpty(Nome)
+                         Select Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Name = Nome)
+        For Each Chamador As Form In Chamadores.Concat({frm_Principal.ActiveMdiChild})
             If Chamador Is Nothing Then Continue For
             For Each Campo As String In {"txt_Cliente", "txt_Entidade", "txt_Fornecedor"}
                 Dim Encontrados As Control() = Chamador.Controls.Find(Campo, True)

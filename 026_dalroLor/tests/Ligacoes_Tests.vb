@@ -1,4 +1,5 @@
 Imports System.ComponentModel
+Imports System.Reflection
 Imports System.Text.RegularExpressions
 Imports dalroLor
 
@@ -298,6 +299,38 @@ Public Class Ligacoes_Tests
         ' The screen's own Load meets a schema without its tables; the search itself reports nothing.
         Assert.DoesNotContain(Mensagens, Function(m) m.Contains("_Pesq"))
         Assert.Equal("4 VENDA", Devolvido)
+    End Sub
+
+    <Fact>
+    Public Sub Pesquisa_de_enderecos_de_entrega_da_nota_de_entrada_lista_os_do_fornecedor_e_devolve_o_escolhido()
+        Dim Escolhido As Long = -1
+        Dim Mensagens = No_Esquema(
+            "CREATE TABLE TBL_ENTIDADES (CD_ENTIDADE INT, DS_ENTIDADE VARCHAR(40)); " &
+            "INSERT INTO TBL_ENTIDADES VALUES (5, 'ARMAZEM CINCO'); " &
+            "CREATE TABLE SEL_ENTIDADES_ENDERECO_ENTREGA (CD_ENTIDADE INT, CD_ITEM INT, DS_ENDERECO_ENTREGA VARCHAR(40), NR_NUMERO_ENTREGA VARCHAR(10), " &
+            "DS_COMPLEMENTO_ENTREGA VARCHAR(40), DS_BAIRRO_ENTREGA VARCHAR(40), DS_CIDADE_ENTREGA VARCHAR(40), DS_UF_ENTREGA VARCHAR(2), NR_CEP_ENTREGA VARCHAR(9)); " &
+            "INSERT INTO SEL_ENTIDADES_ENDERECO_ENTREGA (CD_ENTIDADE, CD_ITEM, DS_ENDERECO_ENTREGA) VALUES (5, 3, 'RUA A'), (6, 9, 'RUA B')",
+            Sub()
+                Dim Formularios = GetType(frm_Principal).Assembly.GetType("dalroLor.My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Nothing)
+                Using Principal = CType(Formularios.GetType().GetProperty("frm_Principal").GetValue(Formularios), frm_Principal)
+                    Principal.Show()
+                    Dim Nota As New frm_NotaFiscal_Entrada With {.MdiParent = Principal}
+                    Nota.Show()
+                    Tela_Teste.Achar(Of TextBox)(Nota, "txt_Fornecedor").Text = "5"
+                    ' ObterCodigoEnderecoArmazenagem sets frm_Chamou = Name, which Centra_Pesquisa clears;
+                    ' frm_Nome is left from an earlier search.
+                    Variaveis.frm_Nome = "frm_Outra_Tela"
+                    Variaveis.frm_Chamou = ""
+                    Using Pesquisa As New frm_PesqEntidades_Endereco_Entrega
+                        Pesquisa.Show()
+                        Tela_Teste.Levantar(Pesquisa, "OnKeyDown", New KeyEventArgs(Keys.Return))
+                    End Using
+                    ' Then it takes CInt(Codigo_Pesquisado) as the storage address.
+                    Escolhido = Variaveis.Codigo_Pesquisado
+                End Using
+            End Sub)
+        Assert.DoesNotContain(Mensagens, Function(m) m.Contains("_Pesq"))
+        Assert.Equal(3, Escolhido)
     End Sub
 
 End Class
