@@ -58,6 +58,9 @@ Partial Public Class frm_PesqMateriais
                 sufixo = ""
             End If
         Next
+        ' "ObterProdutoTroca" names the mode of frm_Pedidos_Troca_Item's search, not a screen: the screen
+        ' is the main window's active one, and reads its txt_Produto afterwards.
+        If chamador Is Nothing AndAlso nome = "ObterProdutoTroca" Then chamador = frm_Principal.ActiveMdiChild
         If chamador Is Nothing Then Exit Sub
 
         ' The screen's own flag that a product came back, which it clears before the search and

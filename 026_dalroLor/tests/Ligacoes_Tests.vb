@@ -301,6 +301,14 @@ Public Class Ligacoes_Tests
         Assert.Equal("4 VENDA", Devolvido)
     End Sub
 
+    ''' <summary>The main window (Tela_Teste.Principal_Sem_Login's) shown: the parent of the screens that open the searches.</summary>
+    Private Shared Function Principal_Mostrada() As frm_Principal
+        Dim Formularios = GetType(frm_Principal).Assembly.GetType("dalroLor.My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Nothing)
+        Dim Principal = CType(Formularios.GetType().GetProperty("frm_Principal").GetValue(Formularios), frm_Principal)
+        Principal.Show()
+        Return Principal
+    End Function
+
     <Fact>
     Public Sub Pesquisa_de_enderecos_de_entrega_da_nota_de_entrada_lista_os_do_fornecedor_e_devolve_o_escolhido()
         Dim Escolhido As Long = -1
@@ -311,9 +319,7 @@ Public Class Ligacoes_Tests
             "DS_COMPLEMENTO_ENTREGA VARCHAR(40), DS_BAIRRO_ENTREGA VARCHAR(40), DS_CIDADE_ENTREGA VARCHAR(40), DS_UF_ENTREGA VARCHAR(2), NR_CEP_ENTREGA VARCHAR(9)); " &
             "INSERT INTO SEL_ENTIDADES_ENDERECO_ENTREGA (CD_ENTIDADE, CD_ITEM, DS_ENDERECO_ENTREGA) VALUES (5, 3, 'RUA A'), (6, 9, 'RUA B')",
             Sub()
-                Dim Formularios = GetType(frm_Principal).Assembly.GetType("dalroLor.My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Nothing)
-                Using Principal = CType(Formularios.GetType().GetProperty("frm_Principal").GetValue(Formularios), frm_Principal)
-                    Principal.Show()
+                Using Principal = Principal_Mostrada()
                     Dim Nota As New frm_NotaFiscal_Entrada With {.MdiParent = Principal}
                     Nota.Show()
                     Tela_Teste.Achar(Of TextBox)(Nota, "txt_Fornecedor").Text = "5"
@@ -331,6 +337,23 @@ Public Class Ligacoes_Tests
             End Sub)
         Assert.DoesNotContain(Mensagens, Function(m) m.Contains("_Pesq"))
         Assert.Equal(3, Escolhido)
+    End Sub
+
+    <Fact>
+    Public Sub Pesquisa_de_produtos_para_troca_devolve_o_produto_a_troca_de_item()
+        Dim Devolvido As String = ""
+        Dim Mensagens = No_Esquema("SELECT 1",
+            Sub()
+                Using Principal = Principal_Mostrada()
+                    Dim Troca As New frm_Pedidos_Troca_Item With {.MdiParent = Principal}
+                    Troca.Show()
+                    ' btn_Produto_Click with swap products listed: frm_Nome = "ObterProdutoTroca"; afterwards it reads txt_Produto.
+                    Escolher_Produto("ObterProdutoTroca")
+                    Devolvido = Tela_Teste.Achar(Of TextBox)(Troca, "txt_Produto").Text & " " & Tela_Teste.Achar(Of Label)(Troca, "lbl_Produto").Text
+                End Using
+            End Sub)
+        Assert.DoesNotContain(Mensagens, Function(m) m.Contains("_Pesq"))
+        Assert.Equal("7 PARAFUSO", Devolvido)
     End Sub
 
 End Class
