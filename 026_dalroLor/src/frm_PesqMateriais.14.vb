@@ -7,11 +7,11 @@ Partial Public Class frm_PesqMateriais
     ''' Hands the chosen product back. Several selected rows go through Multi_Selecao. Otherwise the
     ''' code is left in Codigo_Pesquisado and codigos_Pesquisados (with SelecionouRegistroPesquisa) and
     ''' written into the calling screen, report screens too (the field Selecionar_Relatorios looks for
-    ''' is cleared once this form is shown), found by frm_Nome, which callers set to their own name, optionally followed by a suffix
-    ''' naming the field ("frm_X_Substituto" fills txt_Produto_Substituto or txt_Substituto);
-    ''' without a suffix the field is txt_Produto; else the text box of the button the search was
-    ''' opened from (btn_Equipamento: txt_Equipamento). The description goes to the matching lbl_,
-    ''' and the screen's X_Retornou_Pesquisa_Produto is set.
+    ''' is cleared once this form is shown), found by frm_Nome, which callers set to their own name,
+    ''' optionally followed by a suffix naming the field ("frm_X_Substituto" fills
+    ''' txt_Produto_Substituto or txt_Substituto); without a suffix the field is txt_Produto; else the
+    ''' text box of the button the search was opened from (btn_Equipamento: txt_Equipamento). The
+    ''' description goes to the matching lbl_, and the screen's X_Retornou_Pesquisa_Produto is set.
     ''' </summary>
     Private Sub Selecionar()
         Try
