@@ -9,6 +9,7 @@ using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Class;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Enums;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Coletas;
+using Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Entregas;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Envolvidos;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Eventos;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Imposto;
@@ -147,6 +148,31 @@ namespace MivorioPequenasEmpresasDocumento.Tests
 
                 System.Xml.Linq.XNamespace c = Cte;
                 Assert.Equal("1", System.Xml.Linq.XDocument.Parse(servidor.Recebidos.First()).Descendants(c + "ICMSSN").Single().Element(c + "indSN").Value);
+            }
+        }
+
+        [Theory]
+        [InlineData("comHora", "hProg")]
+        [InlineData("noInter", "hIni")]
+        [InlineData("noInter", "hFim")]
+        public void As_horas_da_entrega_vao_no_relogio_de_24_horas(string grupo, string hora)
+        {
+            using (var servidor = new SefazCteApiServer())
+            {
+                var conhecimento = Conhecimento();
+                var tarde = new DateTime(2024, 5, 12, 15, 30, 0);
+                // A entrega é lida na ordem semData, comData, semHora, comHora, noInter: os grupos anteriores ficam fora do seu caso.
+                conhecimento.DadosComplementares.Entrega = new Entrega
+                {
+                    SemData = new SemData { TipoPeriodo = TipoPeriodo.NaData }, ComData = new ComData { TipoPeriodo = TipoPeriodo.NoPeriodo }, SemHora = new SemHora { TipoPeriodo = TipoPeriodo.NaData },
+                    ComHora = new ComHora { TipoPeriodo = grupo == "comHora" ? TipoPeriodo.NaData : TipoPeriodo.SemHoraData, HoraProgramad = tarde },
+                    NoIntervalo = new NoIntervalo { TipoPeriodo = TipoPeriodo.NoPeriodo, HoraInicial = tarde, HoraFinal = tarde }
+                };
+
+                Assert.Single(Cliente(servidor).TransmitirConhecimento(conhecimento).Protocolos);
+
+                System.Xml.Linq.XNamespace c = Cte;
+                Assert.Equal("15:30:00", System.Xml.Linq.XDocument.Parse(servidor.Recebidos.First()).Descendants(c + grupo).Single().Element(c + hora).Value);
             }
         }
 

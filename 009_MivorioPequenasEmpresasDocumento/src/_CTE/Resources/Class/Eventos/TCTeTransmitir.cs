@@ -1043,8 +1043,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Ev
                 else
                     comHora.tpHor = TCTeInfCteComplEntregaComHoraTpHor.Item3;
 
-                // "hh" formats the hour on a 12-hour clock.
-                comHora.hProg = entrega.ComHora.HoraProgramad.ToString("hh:mm:ss");
+                comHora.hProg = entrega.ComHora.HoraProgramad.ToString("HH:mm:ss");
 
                 comEntrega.Item1 = comHora;
             }
@@ -1052,8 +1051,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Ev
             {
                 var interv = new TCTeInfCteComplEntregaNoInter();
                 interv.tpHor = TCTeInfCteComplEntregaNoInterTpHor.Item4;
-                interv.hIni = entrega.NoIntervalo.HoraInicial.ToString("hh:mm:ss");
-                interv.hFim = entrega.NoIntervalo.HoraFinal.ToString("hh:mm:ss");
+                interv.hIni = entrega.NoIntervalo.HoraInicial.ToString("HH:mm:ss");
+                interv.hFim = entrega.NoIntervalo.HoraFinal.ToString("HH:mm:ss");
 
                 comEntrega.Item1 = interv;
             }
