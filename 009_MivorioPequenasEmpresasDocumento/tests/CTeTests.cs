@@ -151,6 +151,27 @@ namespace MivorioPequenasEmpresasDocumento.Tests
             }
         }
 
+        [Fact]
+        public void Um_CTe_substituto_leva_a_data_prevista_da_nota_e_o_valor_da_nota_referenciada_com_os_centavos()
+        {
+            using (var servidor = new SefazCteApiServer())
+            {
+                var conhecimento = Conhecimento();
+                conhecimento.Identificacao.TipoCTe = (TipoCTE)3;
+                conhecimento.CteNormal.InformacoesDocumentos = new InformacoesDocumentos { InformacoesNotaFiscal = new List<InformacoesNotaFiscal> { new InformacoesNotaFiscal {
+                    Modelo = ModeloNF.Modelo1, Serie = "1", NumeroDocumento = "55", DatadeEmissao = new DateTime(2024, 5, 1), ValorNotaFiscal = 1234.56m, DataPrevistaEntrega = new DateTime(2024, 5, 20) } } };
+                conhecimento.CteNormal.CTeSubstituicao = new InformacoesCTESubstituicao { ChaveCTeOriginal = "42240511222333000181570010000012341000012345", TomadorICMS = new TomadorICMS {
+                    ReferenciaNF = new ReferenciaNotaFiscal { CNPJCPF = "12345678000195", Serie = "1", NumeroDocumento = "55", ValorDocumento = 1234.56m, DataEmissao = new DateTime(2024, 5, 1) } } };
+
+                Assert.Single(Cliente(servidor).TransmitirConhecimento(conhecimento).Protocolos);
+
+                var recebido = System.Xml.Linq.XDocument.Parse(servidor.Recebidos.First());
+                System.Xml.Linq.XNamespace c = Cte;
+                Assert.Equal("2024-05-20", recebido.Descendants(c + "infNF").Single().Element(c + "dPrev").Value);
+                Assert.Equal("1234.56", recebido.Descendants(c + "refNF").Single().Element(c + "valor").Value);
+            }
+        }
+
         [Theory]
         [InlineData("comHora", "hProg")]
         [InlineData("noInter", "hIni")]

@@ -298,9 +298,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Ev
                 docInfNf.nCFOP = item.CFOPPredominante;
                 docInfNf.nPeso = item.PesoEmKG.ToString("0.000", CultureInfo.InvariantCulture);
                 docInfNf.PIN = item.PINSuframa;
-                // dPrev is taken from the emission date, so it always matches dEmi for this
-                // document type.
-                docInfNf.dPrev = item.DatadeEmissao.ToString("yyyy-MM-dd");
+                docInfNf.dPrev = item.DataPrevistaEntrega.ToString("yyyy-MM-dd");
 
                 if (item.UnidadedeTransporte != null)
                     docInfNf.Items = getUnidadeTransporte(item.UnidadedeTransporte).ToArray();
@@ -721,8 +719,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Ev
                 nf.serie = cteTransmitirSubstitutoIcms.ReferenciaNF.Serie;
                 nf.subserie = cteTransmitirSubstitutoIcms.ReferenciaNF.Subserie;
                 nf.nro = cteTransmitirSubstitutoIcms.ReferenciaNF.NumeroDocumento;
-                // The "0" format rounds the note value to a whole number.
-                nf.valor = cteTransmitirSubstitutoIcms.ReferenciaNF.ValorDocumento.ToString("0");
+                nf.valor = cteTransmitirSubstitutoIcms.ReferenciaNF.ValorDocumento.ToString("0.00", CultureInfo.InvariantCulture);
                 nf.dEmi = cteTransmitirSubstitutoIcms.ReferenciaNF.DataEmissao.ToString("yyyy-MM-dd");
 
                 toma.Item = nf;
