@@ -135,6 +135,32 @@ namespace MivorioPequenasEmpresasDocumento.Tests
         }
 
         [Fact]
+        public void As_quantidades_rateadas_vao_com_ponto_decimal_numa_maquina_em_portugues()
+        {
+            var cultura = System.Threading.Thread.CurrentThread.CurrentCulture;
+            System.Threading.Thread.CurrentThread.CurrentCulture = new System.Globalization.CultureInfo("pt-BR");
+            try
+            {
+                using (var servidor = new SefazMdfeApiServer())
+                {
+                    var manifesto = Manifesto();
+                    var unidade = new UnidadeTransporte { Tipo = (TipoUnidadeTransporte)1, Identificacao = "ABC1234", Quantidade = 1.5 };
+                    unidade.UnidadeCarga.Add(new UnidadeCarga { TipoUnidadeCarga = (TipoUnidadeCarga)1, Identificacao = "CONT1", Quantidade = 2.25 });
+                    manifesto.DocumentosVinculados.MunicipiosDescarga[0].Nfe[0].UnidadeTransporte.Add(unidade);
+
+                    var lote = Cliente(servidor).Transmitir(manifesto).Xmls[0];
+
+                    Assert.Equal("1.5", lote.SelectSingleNode("//*[local-name()='infUnidTransp']/*[local-name()='qtdRat']").InnerText);
+                    Assert.Equal("2.25", lote.SelectSingleNode("//*[local-name()='infUnidCarga']/*[local-name()='qtdRat']").InnerText);
+                }
+            }
+            finally
+            {
+                System.Threading.Thread.CurrentThread.CurrentCulture = cultura;
+            }
+        }
+
+        [Fact]
         public void Transmitir_nao_envia_o_manifesto_com_a_UF_do_emitente_diferente_da_UF_emissora()
         {
             using (var servidor = new SefazMdfeApiServer())

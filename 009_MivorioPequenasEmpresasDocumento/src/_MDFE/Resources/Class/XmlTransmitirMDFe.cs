@@ -478,7 +478,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._MDFE.Resources.Class
                     idUnidTransp = item.Identificacao,
                     lacUnidTransp = GetMDFeUnidadeTransporteLacres(item.Lacre),
                     infUnidCarga = GetMDFeUnidadeTransporteUnidadeCargas(item.UnidadeCarga),
-                    qtdRat = item.Quantidade.ToString().Replace(",", "")
+                    qtdRat = item.Quantidade.ToString(System.Globalization.CultureInfo.InvariantCulture)
                 });
             }
 
@@ -496,7 +496,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._MDFE.Resources.Class
                     tpUnidCarga = ((int)item.TipoUnidadeCarga).GetEnumMemberWithMember<TtipoUnidCarga>(),
                     idUnidCarga = item.Identificacao,
                     lacUnidCarga = GetMDFeUnidadeCargaLacres(item.Lacre),
-                    qtdRat = item.Quantidade.ToString()
+                    qtdRat = item.Quantidade.ToString(System.Globalization.CultureInfo.InvariantCulture)
                 });
             }
 
