@@ -289,9 +289,8 @@ Partial Public Class boleto
 			' character now at position 11 feeds the second field's digit.
 			Cp_1 = Mid(Cp_1, 1, 9) & DV_Cp_1 & Mid(Cp_1, 10, 1)
 
-			' Takes barcode positions 26 to 32, 33 to 40 and 43 to 44 (7 + 8 + 2 = 17 characters).
-			' Positions 41 and 42 are skipped.
-			Cp_2 = Mid(Ds_CodBarras, 26, 7) & Mid(Ds_CodBarras, 33, 8) & "" & Mid(Ds_CodBarras, 43, 2)
+			' Takes barcode positions 26 to 32, 33 to 40, 41 to 42 and 43 to 44 (7 + 8 + 2 + 2 = 19 characters).
+			Cp_2 = Mid(Ds_CodBarras, 26, 7) & Mid(Ds_CodBarras, 33, 8) & Mid(Ds_CodBarras, 41, 2) & Mid(Ds_CodBarras, 43, 2)
 			' This digit covers the last character of Cp_1 plus the first 9 of Cp_2, so Cp_1 must
 			' already be rearranged.
 			DV_Cp_2 = DV_Linha_Digitavel(Mid(Cp_1, 11, 1) & Mid(Cp_2, 1, 9))
@@ -303,8 +302,8 @@ Partial Public Class boleto
 			' Valor
 			Cp_5 = Cp_5 & Valor
 
-			' This must run after Cp_2 has its digit inserted. Of its 18 characters, position 11
-			' onward are the original characters 10 to 17, and their digit leads the last field.
+			' This must run after Cp_2 has its digit inserted. Of its 20 characters, position 11
+			' onward are the original characters 10 to 19, and their digit leads the last field.
 			DV_Cp_3 = DV_Linha_Digitavel(Mid(Cp_2, 11, Len(Cp_2)))
 			Cp_5 = DV_Cp_3 & Cp_5
 
