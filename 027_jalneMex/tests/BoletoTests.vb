@@ -66,4 +66,78 @@ Public Class BoletoTests
         Assert.Equal("04198555400000500002123456789012345000004218", Barras)
     End Sub
 
+    ''' <summary>
+    ''' The FEBRABAN rules every bank's slip keeps whatever its free field: 44 digits, the general digit
+    ''' (module 11, weights 2 to 9, over the other 43; 0, 10 and 11 give 1), factor and value at 6 to 19,
+    ''' and a line whose fields are bank and currency with positions 20-24, then 25-34 and 35-44, each with
+    ''' its module-10 digit, then the general digit, factor and value. The banks whose lines are worked
+    ''' out above and in LinhaDigitavelTests have no row here.
+    ''' </summary>
+    <Theory>
+    <InlineData("001")>
+    <InlineData("341")>
+    <InlineData("041")>
+    <InlineData("399 CNR")>
+    <InlineData("399")>
+    <InlineData("389")>
+    <InlineData("356")>
+    <InlineData("422")>
+    Public Sub Slip_keeps_the_FEBRABAN_positions_and_digits(ByVal Banco As String)
+        Const Vencimento As String = "15/08/2024", Fator As String = "9809", Valor As String = "0000008990"
+        Dim Barras As String = "", Linha As String = ""
+        Select Case Banco
+            Case "001"
+                ' As Gerar_Boleto_Bancario: convenio of 7 digits, nosso número of 10, wallet 17.
+                Barras = _boleto.Codigo_Barras_Bradesco(Banco, "9", Vencimento, Valor, "000000" & "1234567" & "0000000123" & "17")
+                Linha = _boleto.Linha_Digitavel_BB(Banco, "9", Vencimento, Valor, Barras)
+            Case "341"
+                ' As Gerar_Boleto_Bancario: wallet 109, nosso número, agency 1234 and account 12345 with their digits.
+                Barras = _boleto.Codigo_Barras_Itau(Banco, "9", Vencimento, Valor, "109", "00000123" & boleto.Modulo_10("1234" & "12345" & "109" & "00000123"), "1234", "12345" & boleto.Modulo_10("1234" & "12345") & "000")
+                Linha = _boleto.Linha_Digitavel_Itau(Banco, "9", Vencimento, Valor, Barras)
+            Case "041"
+                ' Product 2, system 1, agency 1234, beneficiary 1234567, nosso número 00000123, 40.
+                Barras = _boleto.Codigo_Barras_Banrisul(Banco, "9", Vencimento, Valor, "21" & "1234" & "1234567" & "00000123" & "40")
+                Linha = _boleto.Linha_Digitavel_Banrisul(Banco, "9", Vencimento, Valor, "2", "1", "1234", "1234567", "00000123", Barras)
+            Case "399 CNR"
+                ' Beneficiary 1234567, number 0000000012345, Julian date 2284, product 2; the line takes
+                ' positions 20 to 41 from its arguments.
+                Barras = _boleto.Codigo_Barras_HSBC("399", "9", Vencimento, Valor, "1234567", "0000000012345" & "2284" & "2")
+                Linha = _boleto.Linha_Digitavel_HSBC("399", "9", "1234567", "00000000", Vencimento, Valor, "1234522", Barras)
+            Case "399"
+                ' Account 1234567 and number 0000000012345 (the line's arguments), then 00001.
+                Barras = _boleto.Codigo_Barras_HSBC("399", "9", Vencimento, Valor, "1234567", "0000000012345" & "00001")
+                Linha = _boleto.Linha_Digitavel_HSBC("399", "9", "0000000012345", "", Vencimento, Valor, "1234567", Barras)
+            Case "389"
+                Barras = _boleto.Codigo_Barras_Mercantil(Banco, "9", Vencimento, Valor, "1234567890123456789012345")
+                Linha = _boleto.Linha_Digitavel_Mercantil(Banco, "9", Vencimento, Valor, Barras)
+            Case "356"
+                ' Real takes the factor in front of the value.
+                Barras = _boleto.Codigo_Barras_Real(Banco, "9", Vencimento, Fator & Valor, "1234567890123456789012345")
+                Linha = _boleto.Linha_Digitavel_Real(Banco, "9", Vencimento, Fator & Valor, Barras)
+            Case "422"
+                Barras = _boleto.Codigo_Barras_Safra(Banco, "9", Vencimento, Valor, "341", "7123456789012345678901232")
+                Linha = _boleto.Linha_Digitavel_Safra(Banco, "9", Vencimento, Valor, "341", Barras)
+        End Select
+
+        Assert.Equal(44, Barras.Length)
+        Assert.Equal(Fator & Valor, Barras.Substring(5, 14))
+        Dim Soma As Integer = 0, Peso As Integer = 2
+        For Each Digito As Char In StrReverse(Barras.Remove(4, 1))
+            Soma += Val(Digito) * Peso
+            Peso = If(Peso = 9, 2, Peso + 1)
+        Next
+        Assert.Equal(If(11 - Soma Mod 11 > 9, 1, 11 - Soma Mod 11).ToString(), Barras.Substring(4, 1))
+
+        Dim Campos() As String = {Barras.Substring(0, 4) & Barras.Substring(19, 5), Barras.Substring(24, 10), Barras.Substring(34, 10)}
+        For i As Integer = 0 To 2
+            Soma = 0
+            For j As Integer = 1 To Campos(i).Length
+                Dim Produto As Integer = Val(Campos(i)(Campos(i).Length - j)) * If(j Mod 2 = 1, 2, 1)
+                Soma += Produto \ 10 + Produto Mod 10
+            Next
+            Campos(i) = Campos(i).Insert(5, ".") & (10 - Soma Mod 10) Mod 10
+        Next
+        Assert.Equal(String.Join(" ", Campos) & " " & Barras.Substring(4, 1) & " " & Fator & Valor, Linha)
+    End Sub
+
 End Class
