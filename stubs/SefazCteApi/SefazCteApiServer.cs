@@ -19,13 +19,13 @@ using System.Threading;
 using System.Xml;
 using System.Xml.Linq;
 using LocalApi;
+using static LocalApi.SefazSvrs;
 
 namespace SefazCteApi
 {
     public class SefazCteApiServer : LocalApiServer
     {
         private static readonly XNamespace Cte = "http://www.portalfiscal.inf.br/cte";
-        private static readonly XNamespace Soap11 = "http://schemas.xmlsoap.org/soap/envelope/";
         private static readonly XNamespace Soap12 = "http://www.w3.org/2003/05/soap-envelope";
         private const string VerAplic = "SefazCteApi_2.00";
         private readonly ConcurrentDictionary<string, Conhecimento> conhecimentos = new ConcurrentDictionary<string, Conhecimento>();
@@ -64,7 +64,7 @@ namespace SefazCteApi
             var servico = Servicos.FirstOrDefault(s => s.Pasta == pasta);
             if (servico.Servico == null) return LocalResponse.Text(404, "serviço desconhecido: " + request.Path, "text/plain");
             if (request.Method == "GET")
-                return LocalResponse.Text(200, Wsdl(servico.Servico, servico.Operacao, BaseUrl.TrimEnd('/') + request.Path), "text/xml; charset=utf-8");
+                return LocalResponse.Text(200, Wsdl("cte", "http://www.portalfiscal.inf.br/cte/wsdl/" + servico.Servico, servico.Servico, servico.Operacao, BaseUrl.TrimEnd('/') + request.Path), "text/xml; charset=utf-8");
 
             var envelope = XDocument.Parse(request.Body);
             var soap = envelope.Root.Name.Namespace;
@@ -270,68 +270,5 @@ namespace SefazCteApi
                     cte == null ? null : new XElement(Cte + "nProt", cte.Protocolo),
                     new XElement(Cte + "cStat", cStat),
                     new XElement(Cte + "xMotivo", xMotivo)));
-
-        /// <summary>44 digits whose last one is the modulo-11 check digit of the 43 before it.</summary>
-        private static bool ChaveValida(string chave)
-        {
-            if (chave.Length != 44 || !chave.All(char.IsDigit)) return false;
-            int soma = 0, peso = 2;
-            for (var i = 42; i >= 0; i--)
-            {
-                soma += (chave[i] - '0') * peso;
-                peso = peso == 9 ? 2 : peso + 1;
-            }
-            var resto = soma % 11;
-            return chave[43] - '0' == (resto < 2 ? 0 : 11 - resto);
-        }
-
-        /// <summary>One enveloped signature that verifies with the certificate it carries and references the given Id.</summary>
-        private static bool Assinado(XmlDocument documento, string referencia)
-        {
-            var assinaturas = documento.GetElementsByTagName("Signature", SignedXml.XmlDsigNamespaceUrl);
-            return assinaturas.Count == 1 && Confere(documento, (XmlElement)assinaturas[0], referencia);
-        }
-
-        /// <summary>The signature verifies with the certificate it carries and references the given Id.</summary>
-        private static bool Confere(XmlDocument documento, XmlElement assinatura, string referencia)
-        {
-            var signedXml = new SignedXml(documento);
-            signedXml.LoadXml(assinatura);
-            return signedXml.SignedInfo.References.Count == 1
-                && ((Reference)signedXml.SignedInfo.References[0]).Uri == referencia
-                && signedXml.CheckSignature();
-        }
-
-        /// <summary>The WSDL of the service as the SVRS publishes it: SOAP 1.1 and 1.2 bindings of one
-        /// operation whose body and result are mixed XML, with the cteCabecMsg header.</summary>
-        private static string Wsdl(string servico, string operacao, string endereco)
-        {
-            var tns = "http://www.portalfiscal.inf.br/cte/wsdl/" + servico;
-            string Binding(string nome, string prefixo) =>
-                $@"<wsdl:binding name=""{nome}"" type=""tns:{servico}Soap""><{prefixo}:binding transport=""http://schemas.xmlsoap.org/soap/http""/>
-<wsdl:operation name=""{operacao}""><{prefixo}:operation soapAction=""{tns}/{operacao}"" style=""document""/>
-<wsdl:input><{prefixo}:body use=""literal""/><{prefixo}:header message=""tns:{operacao}cteCabecMsg"" part=""cteCabecMsg"" use=""literal""/></wsdl:input>
-<wsdl:output><{prefixo}:body use=""literal""/><{prefixo}:header message=""tns:{operacao}cteCabecMsg"" part=""cteCabecMsg"" use=""literal""/></wsdl:output>
-</wsdl:operation></wsdl:binding>";
-            return $@"<?xml version=""1.0"" encoding=""utf-8""?>
-<wsdl:definitions xmlns:soap=""http://schemas.xmlsoap.org/wsdl/soap/"" xmlns:soap12=""http://schemas.xmlsoap.org/wsdl/soap12/"" xmlns:s=""http://www.w3.org/2001/XMLSchema"" xmlns:tns=""{tns}"" xmlns:wsdl=""http://schemas.xmlsoap.org/wsdl/"" targetNamespace=""{tns}"">
-<wsdl:types><s:schema elementFormDefault=""qualified"" targetNamespace=""{tns}"">
-<s:element name=""cteDadosMsg""><s:complexType mixed=""true""><s:sequence><s:any/></s:sequence></s:complexType></s:element>
-<s:element name=""{operacao}Result""><s:complexType mixed=""true""><s:sequence><s:any/></s:sequence></s:complexType></s:element>
-<s:element name=""cteCabecMsg"" type=""tns:cteCabecMsg""/>
-<s:complexType name=""cteCabecMsg""><s:sequence><s:element minOccurs=""0"" maxOccurs=""1"" name=""cUF"" type=""s:string""/><s:element minOccurs=""0"" maxOccurs=""1"" name=""versaoDados"" type=""s:string""/></s:sequence><s:anyAttribute/></s:complexType>
-</s:schema></wsdl:types>
-<wsdl:message name=""{operacao}SoapIn""><wsdl:part name=""cteDadosMsg"" element=""tns:cteDadosMsg""/></wsdl:message>
-<wsdl:message name=""{operacao}SoapOut""><wsdl:part name=""{operacao}Result"" element=""tns:{operacao}Result""/></wsdl:message>
-<wsdl:message name=""{operacao}cteCabecMsg""><wsdl:part name=""cteCabecMsg"" element=""tns:cteCabecMsg""/></wsdl:message>
-<wsdl:portType name=""{servico}Soap""><wsdl:operation name=""{operacao}""><wsdl:input message=""tns:{operacao}SoapIn""/><wsdl:output message=""tns:{operacao}SoapOut""/></wsdl:operation></wsdl:portType>
-{Binding(servico + "Soap", "soap")}
-{Binding(servico + "Soap12", "soap12")}
-<wsdl:service name=""{servico}"">
-<wsdl:port name=""{servico}Soap"" binding=""tns:{servico}Soap""><soap:address location=""{endereco}""/></wsdl:port>
-<wsdl:port name=""{servico}Soap12"" binding=""tns:{servico}Soap12""><soap12:address location=""{endereco}""/></wsdl:port>
-</wsdl:service>
-</wsdl:definitions>";
-        }
     }
 }

@@ -27,13 +27,13 @@ using System.Threading;
 using System.Xml;
 using System.Xml.Linq;
 using LocalApi;
+using static LocalApi.SefazSvrs;
 
 namespace SefazMdfeApi
 {
     public class SefazMdfeApiServer : LocalApiServer
     {
         private static readonly XNamespace Mdfe = "http://www.portalfiscal.inf.br/mdfe";
-        private static readonly XNamespace Soap12 = "http://www.w3.org/2003/05/soap-envelope";
         private const string VerAplic = "SefazMdfeApi_3.00";
         private readonly ConcurrentDictionary<string, Manifesto> manifestos = new ConcurrentDictionary<string, Manifesto>();
         private readonly ConcurrentDictionary<string, XElement> lotes = new ConcurrentDictionary<string, XElement>();
@@ -69,7 +69,7 @@ namespace SefazMdfeApi
             {
                 var nome = Path.GetFileNameWithoutExtension(request.Path);
                 return OperacoesWsdl.TryGetValue(nome, out var operacaoWsdl)
-                    ? LocalResponse.Text(200, Wsdl(nome, operacaoWsdl, BaseUrl.TrimEnd('/') + request.Path), "text/xml; charset=utf-8")
+                    ? LocalResponse.Text(200, Wsdl("mdfe", "http://www.portalfiscal.inf.br/mdfe/wsdl/" + nome, nome, operacaoWsdl, BaseUrl.TrimEnd('/') + request.Path), "text/xml; charset=utf-8")
                     : LocalResponse.Text(404, "serviço desconhecido: " + request.Path, "text/plain");
             }
 
@@ -307,20 +307,6 @@ namespace SefazMdfeApi
                 new XElement(Mdfe + "cStat", cStat),
                 new XElement(Mdfe + "xMotivo", xMotivo));
 
-        /// <summary>44 digits whose last one is the modulo-11 check digit of the 43 before it.</summary>
-        private static bool ChaveValida(string chave)
-        {
-            if (chave.Length != 44 || !chave.All(char.IsDigit)) return false;
-            int soma = 0, peso = 2;
-            for (var i = 42; i >= 0; i--)
-            {
-                soma += (chave[i] - '0') * peso;
-                peso = peso == 9 ? 2 : peso + 1;
-            }
-            var resto = soma % 11;
-            return chave[43] - '0' == (resto < 2 ? 0 : 11 - resto);
-        }
-
         /// <summary>11 digits, not all the same, whose last two are the modulo-11 check digits.</summary>
         private static bool CpfValido(string cpf)
         {
@@ -333,57 +319,6 @@ namespace SefazMdfeApi
                 if (cpf[n] - '0' != resto) return false;
             }
             return true;
-        }
-
-        /// <summary>One enveloped signature that verifies with the certificate it carries and references the given Id.</summary>
-        private static bool Assinado(XmlDocument documento, string referencia)
-        {
-            var assinaturas = documento.GetElementsByTagName("Signature", SignedXml.XmlDsigNamespaceUrl);
-            if (assinaturas.Count != 1) return false;
-            var signedXml = new SignedXml(documento);
-            signedXml.LoadXml((XmlElement)assinaturas[0]);
-            return signedXml.SignedInfo.References.Count == 1
-                && ((Reference)signedXml.SignedInfo.References[0]).Uri == referencia
-                && signedXml.CheckSignature();
-        }
-
-        private static LocalResponse Soap(XNamespace soap, XName resultado, XElement conteudo)
-        {
-            var envelope = new XElement(soap + "Envelope", new XAttribute(XNamespace.Xmlns + "soap", soap),
-                new XElement(soap + "Body", new XElement(resultado, conteudo)));
-            return LocalResponse.Text(200, envelope.ToString(SaveOptions.DisableFormatting), (soap == Soap12 ? "application/soap+xml" : "text/xml") + "; charset=utf-8");
-        }
-
-        /// <summary>The WSDL of a 1.00 service as the SVRS publishes it: SOAP 1.1 and 1.2 bindings of one
-        /// operation whose body (mdfeDadosMsg) and result are mixed XML, with the mdfeCabecMsg header.</summary>
-        private static string Wsdl(string servico, string operacao, string endereco)
-        {
-            var tns = "http://www.portalfiscal.inf.br/mdfe/wsdl/" + servico;
-            string Binding(string nome, string prefixo) =>
-                $@"<wsdl:binding name=""{nome}"" type=""tns:{servico}Soap""><{prefixo}:binding transport=""http://schemas.xmlsoap.org/soap/http""/>
-<wsdl:operation name=""{operacao}""><{prefixo}:operation soapAction=""{tns}/{operacao}"" style=""document""/>
-<wsdl:input><{prefixo}:body use=""literal""/><{prefixo}:header message=""tns:{operacao}mdfeCabecMsg"" part=""mdfeCabecMsg"" use=""literal""/></wsdl:input>
-<wsdl:output><{prefixo}:body use=""literal""/><{prefixo}:header message=""tns:{operacao}mdfeCabecMsg"" part=""mdfeCabecMsg"" use=""literal""/></wsdl:output>
-</wsdl:operation></wsdl:binding>";
-            return $@"<?xml version=""1.0"" encoding=""utf-8""?>
-<wsdl:definitions xmlns:soap=""http://schemas.xmlsoap.org/wsdl/soap/"" xmlns:soap12=""http://schemas.xmlsoap.org/wsdl/soap12/"" xmlns:s=""http://www.w3.org/2001/XMLSchema"" xmlns:tns=""{tns}"" xmlns:wsdl=""http://schemas.xmlsoap.org/wsdl/"" targetNamespace=""{tns}"">
-<wsdl:types><s:schema elementFormDefault=""qualified"" targetNamespace=""{tns}"">
-<s:element name=""mdfeDadosMsg""><s:complexType mixed=""true""><s:sequence><s:any/></s:sequence></s:complexType></s:element>
-<s:element name=""{operacao}Result""><s:complexType mixed=""true""><s:sequence><s:any/></s:sequence></s:complexType></s:element>
-<s:element name=""mdfeCabecMsg"" type=""tns:mdfeCabecMsg""/>
-<s:complexType name=""mdfeCabecMsg""><s:sequence><s:element minOccurs=""0"" maxOccurs=""1"" name=""cUF"" type=""s:string""/><s:element minOccurs=""0"" maxOccurs=""1"" name=""versaoDados"" type=""s:string""/></s:sequence><s:anyAttribute/></s:complexType>
-</s:schema></wsdl:types>
-<wsdl:message name=""{operacao}SoapIn""><wsdl:part name=""mdfeDadosMsg"" element=""tns:mdfeDadosMsg""/></wsdl:message>
-<wsdl:message name=""{operacao}SoapOut""><wsdl:part name=""{operacao}Result"" element=""tns:{operacao}Result""/></wsdl:message>
-<wsdl:message name=""{operacao}mdfeCabecMsg""><wsdl:part name=""mdfeCabecMsg"" element=""tns:mdfeCabecMsg""/></wsdl:message>
-<wsdl:portType name=""{servico}Soap""><wsdl:operation name=""{operacao}""><wsdl:input message=""tns:{operacao}SoapIn""/><wsdl:output message=""tns:{operacao}SoapOut""/></wsdl:operation></wsdl:portType>
-{Binding(servico + "Soap", "soap")}
-{Binding(servico + "Soap12", "soap12")}
-<wsdl:service name=""{servico}"">
-<wsdl:port name=""{servico}Soap"" binding=""tns:{servico}Soap""><soap:address location=""{endereco}""/></wsdl:port>
-<wsdl:port name=""{servico}Soap12"" binding=""tns:{servico}Soap12""><soap12:address location=""{endereco}""/></wsdl:port>
-</wsdl:service>
-</wsdl:definitions>";
         }
     }
 }

@@ -16,6 +16,7 @@ using System.Threading;
 using System.Xml;
 using System.Xml.Linq;
 using LocalApi;
+using static LocalApi.SefazSvrs;
 
 namespace SefazNfeAutorizacaoApi
 {
@@ -23,7 +24,6 @@ namespace SefazNfeAutorizacaoApi
     {
         private static readonly XNamespace Nfe = "http://www.portalfiscal.inf.br/nfe";
         private static readonly XNamespace Tns = "http://www.portalfiscal.inf.br/nfe/wsdl/NfeAutorizacao";
-        private static readonly XNamespace Soap12 = "http://www.w3.org/2003/05/soap-envelope";
         private const string VerAplic = "SefazNfeAutorizacaoApi";
         private readonly ConcurrentDictionary<string, string> protocolos = new ConcurrentDictionary<string, string>();
         private long ultimoProtocolo;
@@ -36,7 +36,7 @@ namespace SefazNfeAutorizacaoApi
             if (!request.Path.EndsWith("/NfeAutorizacao/NFeAutorizacao.asmx", StringComparison.OrdinalIgnoreCase))
                 return LocalResponse.Text(404, "serviço desconhecido: " + request.Path, "text/plain");
             if (request.Method == "GET")
-                return LocalResponse.Text(200, Wsdl(BaseUrl.TrimEnd('/') + request.Path), "text/xml; charset=utf-8");
+                return LocalResponse.Text(200, Wsdl("nfe", Tns.NamespaceName, "NFeAutorizacao", "nfeAutorizacaoLote", BaseUrl.TrimEnd('/') + request.Path), "text/xml; charset=utf-8");
 
             var envelope = XDocument.Parse(request.Body);
             var soap = envelope.Root.Name.Namespace;
@@ -44,10 +44,7 @@ namespace SefazNfeAutorizacaoApi
             var envio = envelope.Descendants(Tns + "nfeDadosMsg").First().Elements().First();
             Recebidos.Enqueue(envio.ToString(SaveOptions.DisableFormatting));
 
-            var resposta = new XElement(soap + "Envelope", new XAttribute(XNamespace.Xmlns + "soap", soap.NamespaceName),
-                new XElement(soap + "Body", new XElement(Tns + "nfeAutorizacaoLoteResult", Autorizar(cabecalho, envio))));
-            return LocalResponse.Text(200, resposta.ToString(SaveOptions.DisableFormatting),
-                (soap == Soap12 ? "application/soap+xml" : "text/xml") + "; charset=utf-8");
+            return Soap(soap, Tns + "nfeAutorizacaoLoteResult", Autorizar(cabecalho, envio));
         }
 
         private XElement Autorizar(XElement cabecalho, XElement envio)
@@ -67,16 +64,12 @@ namespace SefazNfeAutorizacaoApi
             // scope of infNFe, as they were when it was signed).
             var lote = new XmlDocument { PreserveWhitespace = true };
             lote.LoadXml(envio.ToString(SaveOptions.DisableFormatting));
-            var assinaturas = lote.GetElementsByTagName("Signature", SignedXml.XmlDsigNamespaceUrl);
-            var signedXml = new SignedXml(lote);
-            if (assinaturas.Count == 1) signedXml.LoadXml((XmlElement)assinaturas[0]);
 
             if (string.IsNullOrEmpty(cabecalho?.Element(Tns + "cUF")?.Value) || cabecalho.Element(Tns + "versaoDados")?.Value != (string)envio.Attribute("versao"))
                 return Retorno(tpAmb, cUF, "242", "Rejeição: Cabeçalho da mensagem (nfeCabecMsg) inexistente ou inválido");
-            if ((string)inf.Attribute("Id") != "NFe" + chave || chave.Length != 44 || !chave.All(char.IsDigit) || chave[43] - '0' != Digito(chave.Substring(0, 43)))
+            if ((string)inf.Attribute("Id") != "NFe" + chave || !ChaveValida(chave))
                 return Retorno(tpAmb, cUF, "502", "Rejeição: Erro na Chave de Acesso - Campo Id não corresponde à concatenação dos campos correspondentes");
-            if (assinaturas.Count != 1 || signedXml.SignedInfo.References.Count != 1
-                || ((Reference)signedXml.SignedInfo.References[0]).Uri != "#NFe" + chave || !signedXml.CheckSignature())
+            if (!Assinado(lote, "#NFe" + chave))
                 return Retorno(tpAmb, cUF, "297", "Rejeição: Assinatura difere do calculado");
 
             var novo = "1" + cUF + DateTime.Now.ToString("yy") + Interlocked.Increment(ref ultimoProtocolo).ToString("0000000000");
@@ -106,50 +99,5 @@ namespace SefazNfeAutorizacaoApi
                 new XElement(Nfe + "xMotivo", xMotivo),
                 new XElement(Nfe + "cUF", cUF),
                 new XElement(Nfe + "dhRecbto", DateTime.Now.ToString("yyyy-MM-ddTHH:mm:sszzz")));
-
-        /// <summary>The modulo-11 check digit of the 43 digits of a key (weights 2 to 9 from the right).</summary>
-        private static int Digito(string chave)
-        {
-            int soma = 0, peso = 2;
-            for (var i = chave.Length - 1; i >= 0; i--)
-            {
-                soma += (chave[i] - '0') * peso;
-                peso = peso == 9 ? 2 : peso + 1;
-            }
-            var resto = soma % 11;
-            return resto < 2 ? 0 : 11 - resto;
-        }
-
-        /// <summary>The WSDL of the service as the SVRS publishes it: SOAP 1.1 and 1.2 bindings of
-        /// nfeAutorizacaoLote, whose body and result are mixed XML, with the nfeCabecMsg header.</summary>
-        private static string Wsdl(string endereco)
-        {
-            const string operacao = "nfeAutorizacaoLote";
-            string Binding(string nome, string prefixo) =>
-                $@"<wsdl:binding name=""{nome}"" type=""tns:NFeAutorizacaoSoap""><{prefixo}:binding transport=""http://schemas.xmlsoap.org/soap/http""/>
-<wsdl:operation name=""{operacao}""><{prefixo}:operation soapAction=""{Tns.NamespaceName}/{operacao}"" style=""document""/>
-<wsdl:input><{prefixo}:body use=""literal""/><{prefixo}:header message=""tns:{operacao}nfeCabecMsg"" part=""nfeCabecMsg"" use=""literal""/></wsdl:input>
-<wsdl:output><{prefixo}:body use=""literal""/><{prefixo}:header message=""tns:{operacao}nfeCabecMsg"" part=""nfeCabecMsg"" use=""literal""/></wsdl:output>
-</wsdl:operation></wsdl:binding>";
-            return $@"<?xml version=""1.0"" encoding=""utf-8""?>
-<wsdl:definitions xmlns:soap=""http://schemas.xmlsoap.org/wsdl/soap/"" xmlns:soap12=""http://schemas.xmlsoap.org/wsdl/soap12/"" xmlns:s=""http://www.w3.org/2001/XMLSchema"" xmlns:tns=""{Tns.NamespaceName}"" xmlns:wsdl=""http://schemas.xmlsoap.org/wsdl/"" targetNamespace=""{Tns.NamespaceName}"">
-<wsdl:types><s:schema elementFormDefault=""qualified"" targetNamespace=""{Tns.NamespaceName}"">
-<s:element name=""nfeDadosMsg""><s:complexType mixed=""true""><s:sequence><s:any/></s:sequence></s:complexType></s:element>
-<s:element name=""{operacao}Result""><s:complexType mixed=""true""><s:sequence><s:any/></s:sequence></s:complexType></s:element>
-<s:element name=""nfeCabecMsg"" type=""tns:nfeCabecMsg""/>
-<s:complexType name=""nfeCabecMsg""><s:sequence><s:element minOccurs=""0"" maxOccurs=""1"" name=""cUF"" type=""s:string""/><s:element minOccurs=""0"" maxOccurs=""1"" name=""versaoDados"" type=""s:string""/></s:sequence><s:anyAttribute/></s:complexType>
-</s:schema></wsdl:types>
-<wsdl:message name=""{operacao}SoapIn""><wsdl:part name=""nfeDadosMsg"" element=""tns:nfeDadosMsg""/></wsdl:message>
-<wsdl:message name=""{operacao}SoapOut""><wsdl:part name=""{operacao}Result"" element=""tns:{operacao}Result""/></wsdl:message>
-<wsdl:message name=""{operacao}nfeCabecMsg""><wsdl:part name=""nfeCabecMsg"" element=""tns:nfeCabecMsg""/></wsdl:message>
-<wsdl:portType name=""NFeAutorizacaoSoap""><wsdl:operation name=""{operacao}""><wsdl:input message=""tns:{operacao}SoapIn""/><wsdl:output message=""tns:{operacao}SoapOut""/></wsdl:operation></wsdl:portType>
-{Binding("NFeAutorizacaoSoap", "soap")}
-{Binding("NFeAutorizacaoSoap12", "soap12")}
-<wsdl:service name=""NFeAutorizacao"">
-<wsdl:port name=""NFeAutorizacaoSoap"" binding=""tns:NFeAutorizacaoSoap""><soap:address location=""{endereco}""/></wsdl:port>
-<wsdl:port name=""NFeAutorizacaoSoap12"" binding=""tns:NFeAutorizacaoSoap12""><soap12:address location=""{endereco}""/></wsdl:port>
-</wsdl:service>
-</wsdl:definitions>";
-        }
     }
 }
