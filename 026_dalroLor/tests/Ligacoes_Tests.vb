@@ -39,20 +39,44 @@ Public Class Ligacoes_Tests
             End Sub)
     End Function
 
-    <Fact>
-    Public Sub Pesquisa_de_moeda_da_declaracao_de_importacao_devolve_codigo_e_descricao_aos_campos_da_tela()
-        Dim Mensagens = No_Esquema(
+    ''' <summary>
+    ''' The import declaration screen shown (so the searches find it among the open forms) for a user with
+    ''' every permission on it, in a schema with these tables too.
+    ''' </summary>
+    Private Shared Function Com_Declaracao(Tabelas As String, Acao As Action(Of DeclaracaoImportacaoView)) As List(Of String)
+        Return No_Esquema(
             "CREATE TABLE SEL_PESQUISA_PERMISSOES_USUARIOS (DS_NOMEFORM VARCHAR(60), CD_CODUSUARIO INT, X_ACESSO BOOLEAN, X_INCLUIR BOOLEAN, X_ALTERAR BOOLEAN, X_EXCLUIR BOOLEAN); " &
-            "INSERT INTO SEL_PESQUISA_PERMISSOES_USUARIOS VALUES ('DeclaracaoImportacaoView', 0, TRUE, TRUE, TRUE, TRUE); " &
-            "CREATE TABLE SEL_FINANCEIRO_MOEDAS (CD_MOEDA INT, DS_MOEDA VARCHAR(40)); " &
-            "INSERT INTO SEL_FINANCEIRO_MOEDAS VALUES (2, 'DOLAR'), (3, 'EURO')",
+            "INSERT INTO SEL_PESQUISA_PERMISSOES_USUARIOS VALUES ('DeclaracaoImportacaoView', 0, TRUE, TRUE, TRUE, TRUE); " & Tabelas,
             Sub()
                 Variaveis.Codigo_Usuario = 0
                 Variaveis.Cod_Grupo_Usuario = ""
                 Variaveis.X_Permissoes_Usuario_por_Filial = False
-                Using Di As New DeclaracaoImportacaoView, Pesquisa As New frm_PesqPadrao
-                    ' Shown, the screen is among the open forms the search hands its choice to.
+                Using Di As New DeclaracaoImportacaoView
                     Di.Show()
+                    Acao(Di)
+                End Using
+            End Sub)
+    End Function
+
+    ''' <summary>A search screen whose grid holds one row (code and name in these columns), Enter pressed on it.</summary>
+    Private Shared Sub Escolher_Na_Grade(Pesquisa As Form, Coluna_Codigo As String, Coluna_Nome As String, Codigo As Integer, Nome As String)
+        Dim Linhas As New DataTable
+        Linhas.Columns.Add(Coluna_Codigo, GetType(Integer))
+        Linhas.Columns.Add(Coluna_Nome, GetType(String))
+        Linhas.Rows.Add(Codigo, Nome)
+        Pesquisa.CreateControl()
+        Dim Grade = Tela_Teste.Achar(Of DataGridView)(Pesquisa, "dgv_Pesquisa")
+        Grade.DataSource = Linhas
+        Tela_Teste.Levantar(Grade, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+    End Sub
+
+    <Fact>
+    Public Sub Pesquisa_de_moeda_da_declaracao_de_importacao_devolve_codigo_e_descricao_aos_campos_da_tela()
+        Dim Mensagens = Com_Declaracao(
+            "CREATE TABLE SEL_FINANCEIRO_MOEDAS (CD_MOEDA INT, DS_MOEDA VARCHAR(40)); " &
+            "INSERT INTO SEL_FINANCEIRO_MOEDAS VALUES (2, 'DOLAR'), (3, 'EURO')",
+            Sub(Di)
+                Using Pesquisa As New frm_PesqPadrao
                     ' btnMoeda_Click names the search after the screen's currency field; Centra_Pesquisa clears frm_Chamou.
                     Variaveis.frm_Nome = Di.Name & "_Moeda"
                     Variaveis.frm_Chamou = ""
@@ -73,29 +97,16 @@ Public Class Ligacoes_Tests
 
     <Fact>
     Public Sub Pesquisa_de_entidades_devolve_o_fornecedor_ao_campo_da_declaracao_de_importacao()
-        Dim Mensagens = No_Esquema(
-            "CREATE TABLE SEL_PESQUISA_PERMISSOES_USUARIOS (DS_NOMEFORM VARCHAR(60), CD_CODUSUARIO INT, X_ACESSO BOOLEAN, X_INCLUIR BOOLEAN, X_ALTERAR BOOLEAN, X_EXCLUIR BOOLEAN); " &
-            "INSERT INTO SEL_PESQUISA_PERMISSOES_USUARIOS VALUES ('DeclaracaoImportacaoView', 0, TRUE, TRUE, TRUE, TRUE)",
-            Sub()
-                Variaveis.Codigo_Usuario = 0
-                Variaveis.Cod_Grupo_Usuario = ""
-                Variaveis.X_Permissoes_Usuario_por_Filial = False
-                Using Di As New DeclaracaoImportacaoView, Pesquisa As New frm_PesqEntidades
-                    Di.Show()
-                    ' btnFornecedor_Click names the search after the screen's supplier field.
-                    Variaveis.frm_Nome = Di.Name & "_Fornecedor"
-                    Pesquisa.CreateControl()
-                    Dim Linhas As New DataTable
-                    Linhas.Columns.Add("CD_ENTIDADE", GetType(Integer))
-                    Linhas.Columns.Add("DS_ENTIDADE", GetType(String))
-                    Linhas.Rows.Add(5, "FORNECEDOR CINCO")
-                    Dim Grade = Tela_Teste.Achar(Of DataGridView)(Pesquisa, "dgv_Pesquisa")
-                    Grade.DataSource = Linhas
-                    Tela_Teste.Levantar(Grade, "OnKeyDown", New KeyEventArgs(Keys.Enter))
-
-                    Assert.Equal("5", Tela_Teste.Achar(Of TextBox)(Di, "txtFornecedor").Text)
-                    Assert.Equal("FORNECEDOR CINCO", Tela_Teste.Achar(Of Label)(Di, "lblFornecedor").Text)
+        Dim Mensagens = Com_Declaracao("",
+            Sub(Di)
+                ' btnFornecedor_Click names the search after the screen's supplier field.
+                Variaveis.frm_Nome = Di.Name & "_Fornecedor"
+                Using Pesquisa As New frm_PesqEntidades
+                    Escolher_Na_Grade(Pesquisa, "CD_ENTIDADE", "DS_ENTIDADE", 5, "FORNECEDOR CINCO")
                 End Using
+
+                Assert.Equal("5", Tela_Teste.Achar(Of TextBox)(Di, "txtFornecedor").Text)
+                Assert.Equal("FORNECEDOR CINCO", Tela_Teste.Achar(Of Label)(Di, "lblFornecedor").Text)
             End Sub)
         Assert.Empty(Mensagens)
     End Sub
@@ -174,15 +185,8 @@ Public Class Ligacoes_Tests
     Private Shared Sub Escolher_Produto(Nome As String)
         Variaveis.frm_Nome = Nome
         Variaveis.frm_Chamou = Nome
-        Dim Linhas As New DataTable
-        Linhas.Columns.Add("CD_MATERIAL", GetType(Integer))
-        Linhas.Columns.Add("DS_MATERIAL", GetType(String))
-        Linhas.Rows.Add(7, "PARAFUSO")
         Using Pesquisa As New frm_PesqMateriais
-            Pesquisa.CreateControl()
-            Dim Grade = Tela_Teste.Achar(Of DataGridView)(Pesquisa, "dgv_Pesquisa")
-            Grade.DataSource = Linhas
-            Tela_Teste.Levantar(Grade, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+            Escolher_Na_Grade(Pesquisa, "CD_MATERIAL", "DS_MATERIAL", 7, "PARAFUSO")
         End Using
     End Sub
 
