@@ -1,10 +1,7 @@
 using System.Collections.Generic;
-using System.Linq;
 using System.Reflection;
-using System.Security.Cryptography.X509Certificates;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Resources.Class;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Resources.Class.Abstract;
-using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Enums;
 using Xunit;
 
 namespace MivorioPequenasEmpresasDocumento.Tests
@@ -17,13 +14,7 @@ namespace MivorioPequenasEmpresasDocumento.Tests
     {
         private static NotaEletronicaServico Provedor(string nome)
         {
-            var tipo = typeof(NotaEletronicaServico).Assembly.GetTypes().Single(t => t.Name == nome);
-            var construtor = tipo.GetConstructors().OrderBy(c => c.GetParameters().Length).First();
-            var provedor = (NotaEletronicaServico)construtor.Invoke(construtor.GetParameters().Select(p =>
-                p.ParameterType == typeof(X509Certificate2) ? CertificadoTeste.Certificado
-                : p.ParameterType == typeof(Ambiente) ? Ambiente.Homologacao
-                : p.ParameterType == typeof(NFSEConfiguracao) ? new NFSEConfiguracao { EnderecoWsdl = "http://127.0.0.1:9/servico.svc" }
-                : p.ParameterType == typeof(bool) ? (object)false : null).ToArray());
+            var provedor = NFSeSchemasTests.Provedor(nome);
             typeof(NotaEletronicaServico).GetProperty("NFSETransmitir", BindingFlags.NonPublic | BindingFlags.Instance)
                 .SetValue(provedor, new NFSETransmitir { Prestador = new Prestador { CPFCNPJ = "11222333000181", IM = "12345" } });
             return provedor;
@@ -130,7 +121,7 @@ namespace MivorioPequenasEmpresasDocumento.Tests
             var nota = Provedor(provedor);
 
             Assert.Empty((Dictionary<string, string>)Chamar(nota, "GetMensagensRetorno", resposta));
-            Assert.Equal(resposta, typeof(NotaEletronicaServico).GetProperty("Xml", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(nota));
+            Assert.Equal(resposta, NFSeSchemasTests.Xml(nota));
         }
     }
 }

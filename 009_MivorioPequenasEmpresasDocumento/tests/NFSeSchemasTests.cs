@@ -56,7 +56,7 @@ namespace MivorioPequenasEmpresasDocumento.Tests
             Obra = new Obra { Codigo = 1, CodigoObra = 1, Descricao = "Obra", CodigoART = "1" }
         };
 
-        private static NotaEletronicaServico Provedor(string nome)
+        internal static NotaEletronicaServico Provedor(string nome)
         {
             var tipo = typeof(NotaEletronicaServico).Assembly.GetTypes().Single(t => t.Name == nome);
             var construtor = tipo.GetConstructors().OrderBy(c => c.GetParameters().Length).First();
@@ -87,6 +87,9 @@ namespace MivorioPequenasEmpresasDocumento.Tests
                 throw e.InnerException;
             }
         }
+
+        /// <summary>The XML the provider built (its protected Xml).</summary>
+        internal static string Xml(NotaEletronicaServico provedor) => (string)typeof(NotaEletronicaServico).GetProperty("Xml", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(provedor);
 
         private static string Schema(string nome) => (string)typeof(Resources).GetProperty(nome, BindingFlags.NonPublic | BindingFlags.Static).GetValue(null);
 
@@ -175,7 +178,7 @@ namespace MivorioPequenasEmpresasDocumento.Tests
                 var nota = Nota();
                 nota.Servicos.Add(nota.Servico);
                 MontarEnvio(provedor, nota);
-                var xml = (string)typeof(NotaEletronicaServico).GetProperty("Xml", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(provedor);
+                var xml = Xml(provedor);
 
                 Assert.Contains("<p1:Aliquota>2.0</p1:Aliquota>", xml);
             }
@@ -191,7 +194,7 @@ namespace MivorioPequenasEmpresasDocumento.Tests
         {
             var provedor = Provedor("NotaNfseCariacica");
             MontarEnvio(provedor, Nota());
-            var xml = (string)typeof(NotaEletronicaServico).GetProperty("Xml", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(provedor);
+            var xml = Xml(provedor);
 
             var raiz = XmlUtils.GetXmlDocument(xml).DocumentElement;
             Assert.Equal("tbnfd", raiz.Name);
@@ -227,7 +230,7 @@ namespace MivorioPequenasEmpresasDocumento.Tests
         {
             var provedor = Provedor(nome);
             MontarEnvio(provedor, Nota());
-            var xml = (string)typeof(NotaEletronicaServico).GetProperty("Xml", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(provedor);
+            var xml = Xml(provedor);
 
             Assert.DoesNotContain(XmlUtils.GetXmlDocument(xml).GetElementsByTagName("*").Cast<System.Xml.XmlNode>(), n => n.LocalName.EndsWith("Specified"));
         }
@@ -238,7 +241,7 @@ namespace MivorioPequenasEmpresasDocumento.Tests
         {
             var provedor = Provedor("NotaNfseGiap");
             MontarEnvio(provedor, Nota());
-            var xml = (string)typeof(NotaEletronicaServico).GetProperty("Xml", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(provedor);
+            var xml = Xml(provedor);
 
             var nota = XmlUtils.GetXmlDocument(xml).DocumentElement.ChildNodes.Cast<System.Xml.XmlNode>().Single();
             Assert.Equal("EmissaoNota", nota.Name);
@@ -251,7 +254,7 @@ namespace MivorioPequenasEmpresasDocumento.Tests
         {
             var provedor = Provedor("NotaNfseJoinville");
             MontarEnvio(provedor, Nota());
-            var xml = (string)typeof(NotaEletronicaServico).GetProperty("Xml", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(provedor);
+            var xml = Xml(provedor);
 
             var contato = XmlUtils.GetXmlDocument(xml).GetElementsByTagName("Contato").Cast<System.Xml.XmlNode>().Single();
             Assert.Equal(new[] { "Telefone 32221111", "Email cliente@teste.com.br" }, contato.ChildNodes.Cast<System.Xml.XmlNode>().Select(n => n.Name + " " + n.InnerText));
@@ -262,7 +265,7 @@ namespace MivorioPequenasEmpresasDocumento.Tests
         {
             var provedor = Provedor("NotaAnchieta");
             MontarEnvio(provedor, Nota());
-            var xml = (string)typeof(NotaEletronicaServico).GetProperty("Xml", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(provedor);
+            var xml = Xml(provedor);
 
             var erro = Assert.Throws<XmlSchemaValidationException>(() =>
                 XmlUtils.ValidadeSchema(xml.Replace("<QuantidadeRps>1</QuantidadeRps>", ""), Resources.anchieta_nfse, Resources.anchieta_xmldsig_core_schema20020212));
