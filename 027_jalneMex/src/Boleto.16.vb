@@ -37,7 +37,7 @@ Partial Public Class boleto
             B = Mid(Ds_CodBarras, 5, 1)
             B = B
             ' 5 campo 
-            G = Format(DateDiff(DateInterval.Day, CDate("07/10/1997"), CDate(Fator_Vencimento)), "0000")
+            G = Format(Dias_Fator_Vencimento(Fator_Vencimento), "0000")
             G = G & Valor
 
             Dim Fat As String

@@ -5,6 +5,13 @@ Imports FirebirdSql.Data.FirebirdClient
 
 Partial Public Class boleto
 	' ----------------------------------------------------------------------------------------------------
+	' Due-date factor: days since 07/10/1997; after 9999 (21/02/2025) the banks start it again at 1000.
+	Private Function Dias_Fator_Vencimento(ByVal Fator_Vencimento As String) As Long
+		Dim Dias As Long = DateDiff(DateInterval.Day, CDate("07/10/1997"), CDate(Fator_Vencimento))
+		If Dias > 9999 Then Dias = (Dias - 10000) Mod 9000 + 1000
+		Return Dias
+	End Function
+	' ----------------------------------------------------------------------------------------------------
 	Public Function Linha_Digitavel_BB(ByVal Banco As String, ByVal Moeda As String, ByVal Fator_Vencimento As String, ByVal Valor As String, ByVal Ds_CodBarras As String) As String
 		' Builds the typeable line from an arranged barcode. Any exception goes to Trata_Erros and
 		' the caller gets an empty string.
@@ -43,7 +50,7 @@ Partial Public Class boleto
 			' culture, so the day count depends on the machine's date format. A due date 1000 days
 			' after the base date gives 1000, padded by Nome_Campo_Fator_Vencimento. An earlier
 			' due date gives a negative count.
-			FatorVencto = Format(DateDiff(DateInterval.Day, CDate("07/10/1997"), CDate(Fator_Vencimento)), Nome_Campo_Fator_Vencimento)
+			FatorVencto = Format(Dias_Fator_Vencimento(Fator_Vencimento), Nome_Campo_Fator_Vencimento)
 			' Both operands are String, so + joins them. Factor and value come from the arguments,
 			' not from Ds_CodBarras, so they must match what built the barcode.
 			FatorVencto = FatorVencto + Valor
@@ -75,7 +82,7 @@ Partial Public Class boleto
 			DV_Codigo_Barras = ""
 			' The check digit is computed over this whole string before it is split, so anything
 			' appended here is covered by it.
-			Ds_CodBarras = Banco & Moeda & Format(DateDiff(DateInterval.Day, CDate("07/10/1997"), CDate(Fator_Vencimento)), Nome_Campo_Fator_Vencimento) & Valor & Campo_Livre
+			Ds_CodBarras = Banco & Moeda & Format(Dias_Fator_Vencimento(Fator_Vencimento), Nome_Campo_Fator_Vencimento) & Valor & Campo_Livre
 
 			DV_Codigo_Barras = CN_DV(Ds_CodBarras, Cb_Bradesco, True, 9)
 
@@ -123,7 +130,7 @@ Partial Public Class boleto
 			Cp_5 = Cp_5
 
 			' Fator Vencimento
-			FatorVencto = Format(DateDiff(DateInterval.Day, CDate("07/10/1997"), CDate(Fator_Vencimento)), Nome_Campo_Fator_Vencimento)
+			FatorVencto = Format(Dias_Fator_Vencimento(Fator_Vencimento), Nome_Campo_Fator_Vencimento)
 
 			' Valor
 			FatorVencto = FatorVencto + Valor
@@ -150,7 +157,7 @@ Partial Public Class boleto
 			Ds_CodBarras = ""
 			DV_Codigo_Barras = ""
 			DV_Cp_Livre = ""
-			Ds_CodBarras = Banco & Moeda & Format(DateDiff(DateInterval.Day, CDate("07/10/1997"), CDate(Fator_Vencimento)), Nome_Campo_Fator_Vencimento) & Valor & Campo_Livre
+			Ds_CodBarras = Banco & Moeda & Format(Dias_Fator_Vencimento(Fator_Vencimento), Nome_Campo_Fator_Vencimento) & Valor & Campo_Livre
 
 			' The free-field digit is appended before the general check digit is computed, so that
 			' digit covers it and the raw string grows by one character.
@@ -202,7 +209,7 @@ Partial Public Class boleto
 			Cp_5 = Cp_5
 
 			' Fator Vencimento
-			FatorVencto = Format(DateDiff(DateInterval.Day, CDate("07/10/1997"), CDate(Fator_Vencimento)), Nome_Campo_Fator_Vencimento)
+			FatorVencto = Format(Dias_Fator_Vencimento(Fator_Vencimento), Nome_Campo_Fator_Vencimento)
 
 			' Valor
 			FatorVencto = FatorVencto + Valor
@@ -232,7 +239,7 @@ Partial Public Class boleto
 			DV_Codigo_Barras = ""
 			Ds_Cp_Livre = ""
 			Verifica_DV = ""
-			Ds_CodBarras = Banco & Moeda & Format(DateDiff(DateInterval.Day, CDate("07/10/1997"), CDate(Fator_Vencimento)), Nome_Campo_Fator_Vencimento) & Valor & Campo_Livre
+			Ds_CodBarras = Banco & Moeda & Format(Dias_Fator_Vencimento(Fator_Vencimento), Nome_Campo_Fator_Vencimento) & Valor & Campo_Livre
 
 			Ds_Cp_Livre = Modulo_10(Campo_Livre)
 			' Verifica_DV is a String but is compared with the numbers 1 and 10 below, so those
@@ -298,7 +305,7 @@ Partial Public Class boleto
 
 			Cp_5 = Mid(Ds_CodBarras, 5, 1)
 			' Fator Vencimento
-			Cp_5 = Cp_5 & Format(DateDiff(DateInterval.Day, CDate("07/10/1997"), CDate(Fator_Vencimento)), Nome_Campo_Fator_Vencimento)
+			Cp_5 = Cp_5 & Format(Dias_Fator_Vencimento(Fator_Vencimento), Nome_Campo_Fator_Vencimento)
 			' Valor
 			Cp_5 = Cp_5 & Valor
 
@@ -332,7 +339,7 @@ Partial Public Class boleto
 			' The free field is Carteira, Nr_Nosso_Numero, Nr_Agencia and Nr_Conta_Corrente joined
 			' with no separators. Each must already have its fixed width for the later Mid slices
 			' to line up.
-			Ds_CodBarras = Banco & Moeda & Format(DateDiff(DateInterval.Day, CDate("07/10/1997"), CDate(Fator_Vencimento)), Nome_Campo_Fator_Vencimento) & Valor & Carteira & Nr_Nosso_Numero & Nr_Agencia & Nr_Conta_Corrente
+			Ds_CodBarras = Banco & Moeda & Format(Dias_Fator_Vencimento(Fator_Vencimento), Nome_Campo_Fator_Vencimento) & Valor & Carteira & Nr_Nosso_Numero & Nr_Agencia & Nr_Conta_Corrente
 
 			DV_Codigo_Barras = CN_DV(Ds_CodBarras, Cb_Itau, True, 9)
 
@@ -377,7 +384,7 @@ Partial Public Class boleto
 			Cp_5 = Cp_5
 
 			' Fator Vencimento
-			FatorVencto = Format(DateDiff(DateInterval.Day, CDate("07/10/1997"), CDate(Fator_Vencimento)), Nome_Campo_Fator_Vencimento)
+			FatorVencto = Format(Dias_Fator_Vencimento(Fator_Vencimento), Nome_Campo_Fator_Vencimento)
 
 			' Valor
 			FatorVencto = FatorVencto + Valor
@@ -408,7 +415,7 @@ Partial Public Class boleto
 			' The free-field digit is always appended, ahead of the general check digit that
 			' covers it.
 			DV_Campo_Livre = CN_DV(Campo_Livre, Cb_Sicredi, False, 9)
-			Ds_CodBarras = Banco & Moeda & Format(DateDiff(DateInterval.Day, CDate("07/10/1997"), CDate(Fator_Vencimento)), Nome_Campo_Fator_Vencimento) & Valor & Campo_Livre & DV_Campo_Livre
+			Ds_CodBarras = Banco & Moeda & Format(Dias_Fator_Vencimento(Fator_Vencimento), Nome_Campo_Fator_Vencimento) & Valor & Campo_Livre & DV_Campo_Livre
 
 			DV_Codigo_Barras = CN_DV(Ds_CodBarras, Cb_Sicredi, True, 9)
 
@@ -455,7 +462,7 @@ Partial Public Class boleto
 			Cp_5 = Cp_5
 
 			' Fator Vencimento
-			FatorVencto = Format(DateDiff(DateInterval.Day, CDate("07/10/1997"), CDate(Fator_Vencimento)), Nome_Campo_Fator_Vencimento)
+			FatorVencto = Format(Dias_Fator_Vencimento(Fator_Vencimento), Nome_Campo_Fator_Vencimento)
 
 			' Valor
 			FatorVencto = FatorVencto + Valor

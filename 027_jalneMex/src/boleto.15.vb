@@ -17,13 +17,13 @@ Partial Public Class boleto
                 ' The factor is the day count from the CDate base literal to the due date, padded
                 ' to four digits. A due date 100 days later gives "0100"; past 9999 days it
                 ' becomes five digits and shifts every later barcode position.
-                Codigo = Banco & Moeda & Microsoft.VisualBasic.Format(DateDiff("d", CDate("07/10/1997"), CDate(Fator_Vencimento)), "0000") & Valor & Nr_Nosso_Numero & Campo_Livre
+                Codigo = Banco & Moeda & Microsoft.VisualBasic.Format(Dias_Fator_Vencimento(Fator_Vencimento), "0000") & Valor & Nr_Nosso_Numero & Campo_Livre
             Else
                 Nosso_Numero = CN_DV(Nr_Nosso_Numero, "00000", False, 7)
                 If Nosso_Numero = 1 Then
                     Nosso_Numero = 0
                 End If
-                Codigo = Banco & Moeda & Microsoft.VisualBasic.Format(DateDiff("d", CDate("07/10/1997"), CDate(Fator_Vencimento)), "0000") & Valor & Nr_Nosso_Numero & Campo_Livre
+                Codigo = Banco & Moeda & Microsoft.VisualBasic.Format(Dias_Fator_Vencimento(Fator_Vencimento), "0000") & Valor & Nr_Nosso_Numero & Campo_Livre
             End If
 
             DV_Nosso_Numero = CN_DV(Codigo, "00000", True, 9)
@@ -97,7 +97,7 @@ Partial Public Class boleto
             End If
 
 
-            Campo5 = Microsoft.VisualBasic.Format(DateDiff("d", CDate("07/10/1997"), CDate(Fator_Vencimento)), "0000")
+            Campo5 = Microsoft.VisualBasic.Format(Dias_Fator_Vencimento(Fator_Vencimento), "0000")
             Campo5 = Campo5 & Valor
 
             Linha_Digitavel = Campo1 & Campo2 & Campo3 & Campo4 & Campo5
@@ -140,7 +140,7 @@ Partial Public Class boleto
             Dim Codigo As String = ""
             Dim DV_Codigo As String = ""
 
-            Codigo = Banco & Moeda & Microsoft.VisualBasic.Format(DateDiff("d", CDate("07/10/1997"), CDate(Fator_Vencimento)), "0000") & Valor & Nr_Carteira & Nr_Agencia & Campo_Livre
+            Codigo = Banco & Moeda & Microsoft.VisualBasic.Format(Dias_Fator_Vencimento(Fator_Vencimento), "0000") & Valor & Nr_Carteira & Nr_Agencia & Campo_Livre
             DV_Codigo = CN_DV(Codigo, "00000", True, 9)
             Codigo = Mid(Codigo, 1, 4) & Trim(DV_Codigo) & Mid(Codigo, 5, 43)
 
@@ -183,7 +183,7 @@ Partial Public Class boleto
 
             ' The factor is recomputed from the due date rather than read from barcode positions
             ' 6-9. Both use the same base literal, so they agree.
-            Campo5 = Microsoft.VisualBasic.Format(DateDiff("d", CDate("07/10/1997"), CDate(Fator_Vencimento)), "0000")
+            Campo5 = Microsoft.VisualBasic.Format(Dias_Fator_Vencimento(Fator_Vencimento), "0000")
             Campo5 = Campo5 & Valor
 
             Linha_Digitavel = Campo1 & Campo2 & Campo3 & Campo4 & Campo5
@@ -206,7 +206,7 @@ Partial Public Class boleto
             Dim Codigo As String = ""
             Dim DV_Codigo As String = ""
 
-            Codigo = Banco & Moeda & Microsoft.VisualBasic.Format(DateDiff("d", CDate("07/10/1997"), CDate(Fator_Vencimento)), "0000") & Valor & Campo_Livre
+            Codigo = Banco & Moeda & Microsoft.VisualBasic.Format(Dias_Fator_Vencimento(Fator_Vencimento), "0000") & Valor & Campo_Livre
             DV_Codigo = CN_DV(Codigo, "00000", True, 9)
             Codigo = Mid(Codigo, 1, 4) & Trim(DV_Codigo) & Mid(Codigo, 5, 43)
 
@@ -249,7 +249,7 @@ Partial Public Class boleto
 
             Campo4 = Mid(Ds_CodBarras, 5, 1)
 
-            Campo5 = Microsoft.VisualBasic.Format(DateDiff("d", CDate("07/10/1997"), CDate(Fator_Vencimento)), "0000")
+            Campo5 = Microsoft.VisualBasic.Format(Dias_Fator_Vencimento(Fator_Vencimento), "0000")
             Campo5 = Campo5 & Valor
 
             Linha_Digitavel = Campo1 & Campo2 & Campo3 & Campo4 & Campo5
@@ -341,7 +341,7 @@ Partial Public Class boleto
 
             ' A fixed "9" is written before Campo_Livre, and the typed line repeats it as the
             ' first character of field 1.
-            Codigo = Banco & Moeda & Microsoft.VisualBasic.Format(DateDiff("d", CDate("07/10/1997"), CDate(Fator_Vencimento)), "0000") & Valor & "9" & Campo_Livre
+            Codigo = Banco & Moeda & Microsoft.VisualBasic.Format(Dias_Fator_Vencimento(Fator_Vencimento), "0000") & Valor & "9" & Campo_Livre
             DV_Codigo = CN_DV(Codigo, "00000", True, 9)
             ' Keeps up to 44 characters after position 4, one more than the other builders,
             ' because of the added "9".
@@ -386,7 +386,7 @@ Partial Public Class boleto
 
             Campo4 = Mid(Ds_CodBarras, 5, 1)
 
-            Campo5 = Microsoft.VisualBasic.Format(DateDiff("d", CDate("07/10/1997"), CDate(Fator_Vencimento)), "0000")
+            Campo5 = Microsoft.VisualBasic.Format(Dias_Fator_Vencimento(Fator_Vencimento), "0000")
             Campo5 = Campo5 & Valor
 
 
@@ -411,7 +411,7 @@ Partial Public Class boleto
             Dim Codigo As String = ""
             Dim DV_Codigo As String = ""
 
-            Codigo = Banco & Moeda & Microsoft.VisualBasic.Format(DateDiff("d", CDate("07/10/1997"), CDate(Fator_Vencimento)), "0000") & Valor & Campo_Livre
+            Codigo = Banco & Moeda & Microsoft.VisualBasic.Format(Dias_Fator_Vencimento(Fator_Vencimento), "0000") & Valor & Campo_Livre
             DV_Codigo = CN_DV(Codigo, "00000", True, 9)
             Codigo = Mid(Codigo, 1, 4) & Trim(DV_Codigo) & Mid(Codigo, 5, 43)
 

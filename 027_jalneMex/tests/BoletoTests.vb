@@ -34,6 +34,14 @@ Public Class BoletoTests
     End Sub
 
     <Fact>
+    Public Sub Due_date_factor_starts_again_at_1000_after_21_02_2025()
+        Assert.Equal("34191169200001234561090001234510057721920000",
+                     _boleto.Codigo_Barras_Itau("341", "9", "15/01/2027", "0000123456", "109", "000123451", "0057", "721920000"))
+        Assert.Equal("9999", _boleto.Codigo_Barras_Itau("341", "9", "21/02/2025", "0000123456", "109", "000123451", "0057", "721920000").Substring(5, 4))
+        Assert.Equal("1000", _boleto.Codigo_Barras_Itau("341", "9", "22/02/2025", "0000123456", "109", "000123451", "0057", "721920000").Substring(5, 4))
+    End Sub
+
+    <Fact>
     Public Sub General_digit_is_1_where_module_11_gives_0_10_or_11()
         Dim Barras As String = _boleto.Codigo_Barras_Bradesco("237", "9", "15/03/2010", "0000000002", "1234090000001234500123450")
         Assert.Equal("1", Barras.Substring(4, 1))
