@@ -1,14 +1,22 @@
 using System.Collections.Generic;
+using System.Linq;
 using System.Reflection;
+using System.Threading;
+using System.Xml.Linq;
+using LocalApi;
+using Mivorio.PequenasEmpresas.DocumentosEletronicos;
+using Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Resources.Class;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Resources.Class.Abstract;
+using Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Resources.Enums;
+using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Enums;
 using Xunit;
 
 namespace MivorioPequenasEmpresasDocumento.Tests
 {
     /// <summary>
     /// Cada provedor de NFS-e lê a resposta do serviço com os seus próprios métodos (os que o
-    /// Transmitir, o Consultar e o Cancelar chamam); nada vai a um serviço.
+    /// Transmitir, o Consultar e o Cancelar chamam); só a emissão síncrona vai a um serviço, o local.
     /// </summary>
     public class NFSeRespostasTests
     {
@@ -122,6 +130,58 @@ namespace MivorioPequenasEmpresasDocumento.Tests
 
             Assert.Empty((Dictionary<string, string>)Chamar(nota, "GetMensagensRetorno", resposta));
             Assert.Equal(resposta, NFSeSchemasTests.Xml(nota));
+        }
+
+        /// <summary>Serviço NFS-e local na forma SOAP dos proxies (http://tempuri.org/): à emissão síncrona
+        /// (GerarNfse, EnviarLoteRpsSincrono) responde a nota que dá ao RPS recebido, com número e chave.</summary>
+        private sealed class ServicoNfse : LocalApiServer
+        {
+            private int ultimaNfse;
+
+            protected override LocalResponse Handle(LocalRequest request)
+            {
+                XNamespace soap = "http://schemas.xmlsoap.org/soap/envelope/", ns = "http://tempuri.org/";
+                var operacao = XDocument.Parse(request.Body).Root.Element(soap + "Body").Elements().Single();
+                var numero = Interlocked.Increment(ref ultimaNfse);
+                var cnpj = operacao.Descendants().First(e => e.Name.LocalName == "Cnpj").Value;
+                var nota = new XElement(ns + "ListaNfse", new XElement(ns + "CompNfse", new XElement(ns + "Nfse", new XElement(ns + "InfNfse",
+                    new XElement(ns + "Numero", numero), new XElement(ns + "ChaveAcesso", cnpj + numero.ToString("D10"))))));
+                return LocalResponse.Text(200, new XElement(soap + "Envelope", new XElement(soap + "Body", new XElement(ns + (operacao.Name.LocalName + "Response"),
+                    new XElement(ns + (operacao.Name.LocalName + "Result"), nota)))).ToString(), "text/xml; charset=utf-8");
+            }
+        }
+
+        /// <summary>Marialva (Elotech 2.03) lê da resposta do envio síncrono a chave de acesso da nota gerada.</summary>
+        [Fact]
+        public void O_envio_do_Elotech_volta_com_a_chave_da_nota_gerada()
+        {
+            using (var servico = new ServicoNfse())
+            {
+                var nfse = new NFSE(MunicipioNFSe.MarialvaPR, CertificadoTeste.Certificado, Ambiente.Homologacao, new NFSEConfiguracao { EnderecoWsdl = servico.BaseUrl });
+
+                var retorno = nfse.Transmitir(NFSeSchemasTests.Nota());
+
+                Assert.Empty(retorno.Mensagens);
+                Assert.Equal("112223330001810000000001", retorno.Protocolo);
+            }
+        }
+
+        /// <summary>O Simpliss lê da resposta do GerarNfse o número da nota gerada (o endereço fixo do
+        /// Transmitir dá lugar ao do serviço local).</summary>
+        [Fact]
+        public void O_envio_do_Simpliss_volta_com_o_numero_da_nota_gerada()
+        {
+            using (var servico = new ServicoNfse())
+            {
+                var nota = NFSeSchemasTests.Provedor("NotaSimpliss");
+                typeof(NotaEletronicaServico).GetProperty("NFSETransmitir", BindingFlags.NonPublic | BindingFlags.Instance).SetValue(nota, NFSeSchemasTests.Nota());
+                var envio = (GerarNfseEnvio)nota.GetType().GetMethod("BuscarRpsEnvio", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(nota, null);
+
+                var retorno = (NFSERetorno)Chamar(nota, "TratarRetornoNfse", new NfseService { Url = servico.BaseUrl }.GerarNfse(envio));
+
+                Assert.Empty(retorno.Mensagens);
+                Assert.Equal("1", retorno.Protocolo);
+            }
         }
     }
 }

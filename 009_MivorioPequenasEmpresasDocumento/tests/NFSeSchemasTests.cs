@@ -19,7 +19,7 @@ namespace MivorioPequenasEmpresasDocumento.Tests
     /// </summary>
     public class NFSeSchemasTests
     {
-        private static NFSETransmitir Nota() => new NFSETransmitir
+        internal static NFSETransmitir Nota() => new NFSETransmitir
         {
             Numero = "77",
             Serie = "A1",

@@ -14,10 +14,10 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos.MarialvaElotech
     public partial class NfsePortSoap11Service : System.Web.Services.Protocols.SoapHttpClientProtocol
     {
         [System.Web.Services.Protocols.SoapDocumentMethod("http://tempuri.org/EnviarLoteRpsSincrono", RequestNamespace = "http://tempuri.org/", ResponseNamespace = "http://tempuri.org/", Use = System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle = System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]
-        public string EnviarLoteRpsSincrono(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Elotech203.EnviarLoteRpsSincronoEnvio p0)
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Elotech203.EnviarLoteRpsSincronoResposta EnviarLoteRpsSincrono(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Elotech203.EnviarLoteRpsSincronoEnvio p0)
         {
             var results = Invoke("EnviarLoteRpsSincrono", new object[] { p0 });
-            return (string)results[0];
+            return (global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Elotech203.EnviarLoteRpsSincronoResposta)results[0];
         }
         [System.Web.Services.Protocols.SoapDocumentMethod("http://tempuri.org/CancelarNfse", RequestNamespace = "http://tempuri.org/", ResponseNamespace = "http://tempuri.org/", Use = System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle = System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]
         public Mivorio.PequenasEmpresas.DocumentosEletronicos.MarialvaElotech.CancelarNfseResposta CancelarNfse(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Elotech203.CancelarNfseEnvio p0)

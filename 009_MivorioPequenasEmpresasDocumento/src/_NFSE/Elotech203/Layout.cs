@@ -36,6 +36,9 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Elotech203
     }
     public partial class EnviarLoteRpsSincronoResposta
     {
+        [System.Xml.Serialization.XmlElement("ListaNfse", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Elotech203.EnviarLoteRpsSincronoRespostaListaNfse))]
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Elotech203.ListaMensagemRetorno))]
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetornoLote", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Elotech203.ListaMensagemRetornoLote))]
         public object Item { get; set; }
     }
     public partial class EnviarLoteRpsSincronoRespostaListaNfse

@@ -7,6 +7,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss
     }
     public partial class CancelarNfseResposta
     {
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss.CancelarNfseRespostaListaMensagemRetorno))]
+        [System.Xml.Serialization.XmlElement("RetCancelamento", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss.tcRetCancelamento))]
         public object Item { get; set; }
     }
     public partial class CancelarNfseRespostaListaMensagemRetorno
@@ -14,8 +16,13 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss
         [System.Xml.Serialization.XmlElement("MensagemRetorno")]
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss.tcMensagemRetorno[] MensagemRetorno { get; set; }
     }
-    public partial class CodigosEstados
+    public enum CodigosEstados
     {
+        RO = 11, AC = 12, AM = 13, RR = 14, PA = 15, AP = 16, TO = 17,
+        MA = 21, PI = 22, CE = 23, RN = 24, PB = 25, PE = 26, AL = 27, SE = 28, BA = 29,
+        MG = 31, ES = 32, RJ = 33, SP = 35,
+        PR = 41, SC = 42, RS = 43,
+        MS = 50, MT = 51, GO = 52, DF = 53
     }
     public partial class ConsultarLoteRpsEnvio
     {
@@ -33,6 +40,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss
     }
     public partial class ConsultarNfseRpsResposta
     {
+        [System.Xml.Serialization.XmlElement("CompNfse", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss.tcCompNfse))]
         public object Item { get; set; }
     }
     public partial class GerarNfseEnvio
@@ -41,6 +49,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss
     }
     public partial class GerarNfseResposta
     {
+        [System.Xml.Serialization.XmlElement("ListaNfse", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss.GerarNfseRespostaListaNfse))]
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss.GerarNfseRespostaListaMensagemRetorno))]
         public object Item { get; set; }
     }
     public partial class GerarNfseRespostaListaMensagemRetorno
@@ -62,22 +72,22 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss
     public partial class NfseService : System.Web.Services.Protocols.SoapHttpClientProtocol
     {
         [System.Web.Services.Protocols.SoapDocumentMethod("http://tempuri.org/CancelarNfse", RequestNamespace = "http://tempuri.org/", ResponseNamespace = "http://tempuri.org/", Use = System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle = System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]
-        public object CancelarNfse(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss.CancelarNfseEnvio p0)
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss.CancelarNfseResposta CancelarNfse(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss.CancelarNfseEnvio p0)
         {
             var results = Invoke("CancelarNfse", new object[] { p0 });
-            return (object)results[0];
+            return (global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss.CancelarNfseResposta)results[0];
         }
         [System.Web.Services.Protocols.SoapDocumentMethod("http://tempuri.org/ConsultarNfseRps", RequestNamespace = "http://tempuri.org/", ResponseNamespace = "http://tempuri.org/", Use = System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle = System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]
-        public object ConsultarNfseRps(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss.ConsultarNfseRpsEnvio p0)
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss.ConsultarNfseRpsResposta ConsultarNfseRps(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss.ConsultarNfseRpsEnvio p0)
         {
             var results = Invoke("ConsultarNfseRps", new object[] { p0 });
-            return (object)results[0];
+            return (global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss.ConsultarNfseRpsResposta)results[0];
         }
         [System.Web.Services.Protocols.SoapDocumentMethod("http://tempuri.org/GerarNfse", RequestNamespace = "http://tempuri.org/", ResponseNamespace = "http://tempuri.org/", Use = System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle = System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]
-        public object GerarNfse(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss.GerarNfseEnvio p0)
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss.GerarNfseResposta GerarNfse(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss.GerarNfseEnvio p0)
         {
             var results = Invoke("GerarNfse", new object[] { p0 });
-            return (object)results[0];
+            return (global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss.GerarNfseResposta)results[0];
         }
     }
     [System.Xml.Serialization.XmlType(Namespace = "http://www.w3.org/2000/09/xmldsig#")]
