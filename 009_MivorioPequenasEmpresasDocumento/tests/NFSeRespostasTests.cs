@@ -1,15 +1,18 @@
+using System;
 using System.Collections.Generic;
 using System.Linq;
+using System.Net;
 using System.Reflection;
+using System.Security;
 using System.Threading;
 using System.Xml.Linq;
 using LocalApi;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos;
+using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Enums;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Resources.Class;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Resources.Class.Abstract;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Resources.Enums;
-using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Enums;
 using Xunit;
 
 namespace MivorioPequenasEmpresasDocumento.Tests
@@ -181,6 +184,82 @@ namespace MivorioPequenasEmpresasDocumento.Tests
 
                 Assert.Empty(retorno.Mensagens);
                 Assert.Equal("1", retorno.Protocolo);
+            }
+        }
+
+        /// <summary>
+        /// O serviço SOAP (document/literal) do provedor nesta máquina: o endereço fixo do provedor é
+        /// levado a ele (WebRequest.RegisterPrefix). Cada operação, de tantos parâmetros texto quantos
+        /// dados, guarda o pedido e devolve as suas respostas pela ordem, a última daí em diante.
+        /// </summary>
+        private sealed class Servico : LocalApiServer, IWebRequestCreate
+        {
+            private static Servico atual;
+            private readonly string nome;
+            private readonly int parametros;
+            private readonly Dictionary<string, Queue<string>> respostas;
+            public readonly List<KeyValuePair<string, string>> Pedidos = new List<KeyValuePair<string, string>>();
+
+            public Servico(string endereco, string nome, int parametros, Dictionary<string, Queue<string>> respostas)
+            {
+                this.nome = nome;
+                this.parametros = parametros;
+                this.respostas = respostas;
+                atual = this;
+                WebRequest.RegisterPrefix(endereco, this);
+            }
+
+            public WebRequest Create(Uri uri) => WebRequest.CreateHttp(atual.BaseUrl + uri.PathAndQuery.TrimStart('/'));
+
+            protected override LocalResponse Handle(LocalRequest pedido)
+            {
+                var operacoes = respostas.Keys;
+                if (pedido.Method == "GET")
+                    return LocalResponse.Text(200, "<definitions xmlns=\"http://schemas.xmlsoap.org/wsdl/\" xmlns:soap=\"http://schemas.xmlsoap.org/wsdl/soap/\" " +
+                        "xmlns:s=\"http://www.w3.org/2001/XMLSchema\" xmlns:tns=\"urn:t\" targetNamespace=\"urn:t\"><types><s:schema elementFormDefault=\"qualified\" targetNamespace=\"urn:t\">" +
+                        string.Concat(operacoes.Select(o => "<s:element name=\"" + o + "\"><s:complexType><s:sequence>" +
+                            string.Concat(Enumerable.Range(0, parametros).Select(i => "<s:element name=\"p" + i + "\" type=\"s:string\"/>")) + "</s:sequence></s:complexType></s:element>" +
+                            "<s:element name=\"" + o + "Response\"><s:complexType><s:sequence><s:element name=\"r\" type=\"s:string\"/></s:sequence></s:complexType></s:element>")) +
+                        "</s:schema></types>" +
+                        string.Concat(operacoes.Select(o => "<message name=\"" + o + "In\"><part name=\"parameters\" element=\"tns:" + o + "\"/></message>" +
+                            "<message name=\"" + o + "Out\"><part name=\"parameters\" element=\"tns:" + o + "Response\"/></message>")) +
+                        "<portType name=\"P\">" + string.Concat(operacoes.Select(o => "<operation name=\"" + o + "\"><input message=\"tns:" + o + "In\"/><output message=\"tns:" + o + "Out\"/></operation>")) +
+                        "</portType><binding name=\"B\" type=\"tns:P\"><soap:binding transport=\"http://schemas.xmlsoap.org/soap/http\"/>" +
+                        string.Concat(operacoes.Select(o => "<operation name=\"" + o + "\"><soap:operation soapAction=\"urn:t/" + o + "\" style=\"document\"/>" +
+                            "<input><soap:body use=\"literal\"/></input><output><soap:body use=\"literal\"/></output></operation>")) +
+                        "</binding><service name=\"" + nome + "\"><port name=\"B\" binding=\"tns:B\"><soap:address location=\"" + BaseUrl + "\"/></port></service></definitions>", "text/xml");
+                var operacao = pedido.Header("SOAPAction").Trim('"').Substring("urn:t/".Length);
+                var fila = respostas[operacao];
+                Pedidos.Add(new KeyValuePair<string, string>(operacao, pedido.Body));
+                return LocalResponse.Text(200, "<soap:Envelope xmlns:soap=\"http://schemas.xmlsoap.org/soap/envelope/\"><soap:Body><" + operacao + "Response xmlns=\"urn:t\"><r>" +
+                    SecurityElement.Escape(fila.Count > 1 ? fila.Dequeue() : fila.Peek()) + "</r></" + operacao + "Response></soap:Body></soap:Envelope>", "text/xml; charset=utf-8");
+            }
+        }
+
+        /// <summary>
+        /// O protocolo da resposta do envio vai à consulta do lote; Gaspar e Carioca antes esperam o
+        /// processamento: a situação 2 (não processado) mantém a espera e a 4 (processado) a encerra.
+        /// </summary>
+        [Theory]
+        [InlineData("NotaGaspar", "http://nfsehml.gaspar.sc.gov.br/", "NFSEconsulta", 1, "", "consultarSituacaoLoteRps", "consultarLoteRps")]
+        [InlineData("NotaNotaCarioca", "https://homologacao.notacarioca.rio.gov.br/", "Nfse", 1, "http://www.abrasf.org.br/ABRASF/arquivos/nfse.xsd", "ConsultarSituacaoLoteRps", "ConsultarLoteRps")]
+        [InlineData("NotaSaoJosePinhais", "https://nfe.sjp.pr.gov.br/", "nfse", 2, "http://nfe.sjp.pr.gov.br/cabecalho_v03.xsd", null, "ConsultarLoteRpsV3")]
+        public void O_protocolo_do_envio_vai_a_consulta_do_lote(string provedor, string endereco, string nome, int parametros, string ns, string situacao, string consulta)
+        {
+            var lote = "<ConsultarLoteRpsResposta xmlns=\"" + ns + "\"><ListaNfse /></ConsultarLoteRpsResposta>";
+            var respostas = new Dictionary<string, Queue<string>> { [consulta] = new Queue<string>(new[] { lote }) };
+            if (situacao != null)
+                respostas[situacao] = new Queue<string>(new[] { 2, 4 }.Select(s => "<ConsultarSituacaoLoteRpsResposta xmlns=\"" + ns + "\"><NumeroLote>5</NumeroLote>" +
+                    "<Situacao>" + s + "</Situacao></ConsultarSituacaoLoteRpsResposta>"));
+            var envio = "<EnviarLoteRpsResposta xmlns=\"" + ns + "\"><NumeroLote>5</NumeroLote><DataRecebimento>2024-03-15T09:00:00</DataRecebimento>" +
+                "<Protocolo>PROT-77</Protocolo></EnviarLoteRpsResposta>";
+
+            using (var servico = new Servico(endereco, nome, parametros, respostas))
+            {
+                Assert.Equal(lote, Chamar(Provedor(provedor), "GetReturnTrasmitir", envio));
+
+                Assert.Equal(new[] { situacao, situacao, consulta }.Where(o => o != null), servico.Pedidos.Select(p => p.Key));
+                Assert.All(servico.Pedidos, p => Assert.Contains("PROT-77", p.Value));
             }
         }
     }

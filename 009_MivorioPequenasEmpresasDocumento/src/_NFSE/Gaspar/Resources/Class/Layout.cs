@@ -22,6 +22,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Gaspar.Resources.
     }
     public partial class ConsultarSituacaoLoteRpsResposta
     {
+        [System.Xml.Serialization.XmlElement("NumeroLote", typeof(string))]
+        [System.Xml.Serialization.XmlElement("Situacao", typeof(sbyte))]
         public object[] Items { get; set; }
     }
     public partial class ConsultarSituacaoLoteRpsRespostaItems

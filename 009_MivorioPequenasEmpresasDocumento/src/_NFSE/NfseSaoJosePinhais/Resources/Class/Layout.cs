@@ -31,6 +31,12 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseSaoJosePinhai
     [System.Xml.Serialization.XmlRoot(Namespace = "http://nfe.sjp.pr.gov.br/cabecalho_v03.xsd", IsNullable = false)]
     public partial class EnviarLoteRpsResposta
     {
+        [System.Xml.Serialization.XmlIgnore]
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseSaoJosePinhais.Resources.Class.ItemsChoiceType[] ItemsElementName { get; set; }
+        [System.Xml.Serialization.XmlElement("NumeroLote", typeof(string))]
+        [System.Xml.Serialization.XmlElement("DataRecebimento", typeof(System.DateTime))]
+        [System.Xml.Serialization.XmlElement("Protocolo", typeof(string))]
+        [System.Xml.Serialization.XmlChoiceIdentifier("ItemsElementName")]
         public object[] Items { get; set; }
     }
     [System.Xml.Serialization.XmlType(Namespace = "http://nfe.sjp.pr.gov.br/cabecalho_v03.xsd")]
@@ -43,6 +49,13 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseSaoJosePinhai
     {
         Cnpj,
         Cpf,
+    }
+    [System.Xml.Serialization.XmlType(Namespace = "http://nfe.sjp.pr.gov.br/cabecalho_v03.xsd")]
+    public enum ItemsChoiceType
+    {
+        NumeroLote,
+        DataRecebimento,
+        Protocolo,
     }
     [System.Xml.Serialization.XmlType(Namespace = "http://www.w3.org/2000/09/xmldsig#")]
     [System.Xml.Serialization.XmlRoot("Signature", Namespace = "http://www.w3.org/2000/09/xmldsig#", IsNullable = false)]

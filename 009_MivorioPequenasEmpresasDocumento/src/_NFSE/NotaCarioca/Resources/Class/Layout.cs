@@ -30,6 +30,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaCarioca.Resou
     [System.Xml.Serialization.XmlRoot(Namespace = "http://www.abrasf.org.br/ABRASF/arquivos/nfse.xsd", IsNullable = false)]
     public partial class ConsultarSituacaoLoteRpsResposta
     {
+        [System.Xml.Serialization.XmlElement("NumeroLote", typeof(string))]
+        [System.Xml.Serialization.XmlElement("Situacao", typeof(sbyte))]
         public object[] Items { get; set; }
     }
     [System.Xml.Serialization.XmlType(Namespace = "http://www.abrasf.org.br/ABRASF/arquivos/nfse.xsd")]
