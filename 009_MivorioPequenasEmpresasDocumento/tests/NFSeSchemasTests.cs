@@ -260,6 +260,40 @@ namespace MivorioPequenasEmpresasDocumento.Tests
             Assert.Equal(new[] { "Telefone 32221111", "Email cliente@teste.com.br" }, contato.ChildNodes.Cast<System.Xml.XmlNode>().Select(n => n.Name + " " + n.InnerText));
         }
 
+        /// <summary>O DSF renomeia a raiz do lote para ns1:ReqEnvioLoteRPS e assina o lote já renomeado.</summary>
+        [Fact]
+        public void O_lote_do_DSF_vai_com_a_raiz_ns1_e_assinado()
+        {
+            var provedor = Provedor("NotaDSFNET");
+            var nota = Nota();
+            nota.Serie = "1";
+            MontarEnvio(provedor, nota);
+
+            var documento = XmlUtils.GetXmlDocument(Xml(provedor));
+            var assinatura = new System.Security.Cryptography.Xml.SignedXml(documento);
+            assinatura.LoadXml((System.Xml.XmlElement)documento.GetElementsByTagName("Signature", "http://www.w3.org/2000/09/xmldsig#")[0]);
+            Assert.Equal("ns1:ReqEnvioLoteRPS", documento.DocumentElement.Name);
+            Assert.True(assinatura.CheckSignature(CertificadoTeste.Certificado, true));
+        }
+
+        /// <summary>Caxias do Sul põe o pedido de situação do lote no corpo SOAP sem a declaração XML.</summary>
+        [Fact]
+        public void O_pedido_de_situacao_do_lote_de_Caxias_vai_sem_declaracao_XML()
+        {
+            var dados = new NFSEConsultar { Protocolo = "5", Prestador = Nota().Prestador };
+            string corpo;
+            try
+            {
+                corpo = (string)((object[])typeof(NotaEletronicaServico).GetMethod("GetWebMethodParamsConsultar", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(Provedor("NotaNfseCaxias"), new object[] { dados })).Single();
+            }
+            catch (TargetInvocationException e)
+            {
+                throw e.InnerException;
+            }
+
+            Assert.DoesNotContain("<?xml", corpo);
+        }
+
         [Fact]
         public void Um_lote_sem_elemento_obrigatorio_e_recusado()
         {

@@ -19,25 +19,22 @@ namespace Mivorio.PequenasEmpresas.Utils
     {
         private static XmlWriterSettings WriterSettings(bool omitirDeclaracao) => new XmlWriterSettings
         {
-            Encoding = new UTF8Encoding(false),
             OmitXmlDeclaration = omitirDeclaracao,
             Indent = false
         };
 
-        /// <summary>Serializa o objeto em texto XML; omitirDeclaracao tira o &lt;?xml ...?&gt;.</summary>
+        /// <summary>
+        /// Serializa o objeto em texto XML; omitirDeclaracao tira o &lt;?xml ...?&gt;, que é a de um
+        /// texto (encoding="utf-16"). Sem namespaces a raiz só declara o seu namespace (sem xsi/xsd).
+        /// </summary>
         public static string Serializar(object objeto, bool omitirDeclaracao = false, XmlSerializerNamespaces namespaces = null)
         {
             var serializer = new XmlSerializer(objeto.GetType());
-            using (var stream = new MemoryStream())
+            using (var texto = new StringWriter())
             {
-                using (var writer = XmlWriter.Create(stream, WriterSettings(omitirDeclaracao)))
-                {
-                    if (namespaces != null)
-                        serializer.Serialize(writer, objeto, namespaces);
-                    else
-                        serializer.Serialize(writer, objeto);
-                }
-                return new UTF8Encoding(false).GetString(stream.ToArray());
+                using (var writer = XmlWriter.Create(texto, WriterSettings(omitirDeclaracao)))
+                    serializer.Serialize(writer, objeto, namespaces ?? new XmlSerializerNamespaces(new[] { new XmlQualifiedName("", new XmlReflectionImporter().ImportTypeMapping(objeto.GetType()).Namespace) }));
+                return texto.ToString();
             }
         }
 

@@ -1,6 +1,7 @@
 // Layout classes and enums that the code of this namespace uses, with the members it uses.
 namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.DSFNET.Resources.Class
 {
+    [System.Xml.Serialization.XmlRoot(Namespace = "http://localhost:8080/WsNFe2/lote", IsNullable = false)]
     public partial class ReqEnvioLoteRPS
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.DSFNET.Resources.Class.ReqEnvioLoteRPSCabecalho Cabecalho { get; set; }
