@@ -66,7 +66,7 @@ Public MustInherit Class Pesquisa_Lista
     End Function
 
     ''' <summary>All the controls inside a control, at any depth.</summary>
-    Private Shared Function Controles(ByVal Pai As Control) As IEnumerable(Of Control)
+    Friend Shared Function Controles(ByVal Pai As Control) As IEnumerable(Of Control)
         Return Pai.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(Controles(c)))
     End Function
 

@@ -8,8 +8,9 @@ Partial Public Class frm_PesqEntidades
     ''' registration screen loads it), codigos_Pesquisados, SelecionarConcluido, and the caller's
     ''' field: the one frm_Nome's suffix names (frm_Filial_Contador: txt_Contador, or without "_":
     ''' DeclaracaoImportacaoView_Fornecedor: txtFornecedor), else the text box
-    ''' of the button the search was opened from (btn_Entidade: txt_Entidade), its name into lab_ or
-    ''' lbl_. Several rows (report filters) go as "1;5;7" with "SELEÇÃO MULTIPLA".
+    ''' of the button the search was opened from (btn_Entidade: txt_Entidade), else the text box whose
+    ''' typed name the Load searched for (frm_Financeiro_Titulos_APagar: txt_Fornecedor), its name
+    ''' into lab_ or lbl_. Several rows (report filters) go as "1;5;7" with "SELEÇÃO MULTIPLA".
     ''' </summary>
     Private Sub Selecionar()
         Try
@@ -52,6 +53,7 @@ Partial Public Class frm_PesqEntidades
                         If Achados.Length > 0 Then Campo = Achados(0)
                     End If
                 End If
+                If Campo Is Nothing AndAlso X_Pesquisa_Nome_Digitado Then Campo = Pesquisa_Lista.Controles(Chamou).OfType(Of TextBox)().FirstOrDefault(Function(c) c.Text = txt_Texto.Text)
 
                 If Campo IsNot Nothing Then
                     Campo.Text = Cd

@@ -305,13 +305,46 @@ Public Class Ligacoes_Tests
         Assert.Equal("4 VENDA", Devolvido)
     End Sub
 
+    ''' <summary>The program's default instance of a screen (My.Forms), which the screens name by their class.</summary>
+    Private Shared Function Padrao(Nome As String) As Form
+        Dim Formularios = GetType(frm_Principal).Assembly.GetType("dalroLor.My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Nothing)
+        Return CType(Formularios.GetType().GetProperty(Nome).GetValue(Formularios), Form)
+    End Function
+
     ''' <summary>The main window (Tela_Teste.Principal_Sem_Login's) shown: the parent of the screens that open the searches.</summary>
     Private Shared Function Principal_Mostrada() As frm_Principal
-        Dim Formularios = GetType(frm_Principal).Assembly.GetType("dalroLor.My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Nothing)
-        Dim Principal = CType(Formularios.GetType().GetProperty("frm_Principal").GetValue(Formularios), frm_Principal)
+        Dim Principal = CType(Padrao("frm_Principal"), frm_Principal)
         Principal.Show()
         Return Principal
     End Function
+
+    <Fact>
+    Public Sub Pesquisa_de_entidades_devolve_o_fornecedor_digitado_pelo_nome_ao_titulo_a_pagar()
+        Dim Devolvido As String = ""
+        No_Esquema(
+            "CREATE TABLE TBL_FORMULARIOS (CD_FORMULARIO INT, DS_NOMEFORM VARCHAR(60)); " &
+            "CREATE TABLE TBL_USUARIOS_PERMISSOES (CD_CODUSUARIO INT, CD_FORMULARIO INT, DS_CAMPO_ORDENAR VARCHAR(60), X_OCULTA_PESQUISA BOOLEAN, X_METODO INT, CD_CAMPO INT)",
+            Sub()
+                Dim Titulo = Padrao("frm_Financeiro_Titulos_APagar")
+                Titulo.Show()
+                ' The search the field's Validating opens has searched the name typed there; the user picks its row.
+                ' Its own query (GETDATE) fails on this database, and the error report leaves frm_Nome at the search's
+                ' name: it goes back to the caller's, as the Validating set it.
+                Tela_Teste.Conduzido = Padrao("frm_PesqEntidades")
+                AddHandler Tela_Teste.Conduzido.Shown, Sub(Pesquisa, e)
+                                                           Variaveis.frm_Nome = Titulo.Name
+                                                           Escolher_Na_Grade(CType(Pesquisa, Form), "CD_ENTIDADE", "DS_ENTIDADE", 5, "FORNECEDOR CINCO")
+                                                       End Sub
+                Dim Fornecedor = Tela_Teste.Achar(Of TextBox)(Titulo, "txt_Fornecedor")
+                Variaveis.txt_DescCampo = ""
+                Fornecedor.Text = "CINCO"
+                Tela_Teste.Levantar(Fornecedor, "OnValidating", New CancelEventArgs)
+                Tela_Teste.Conduzido = Nothing
+                Devolvido = Fornecedor.Text & " " & Tela_Teste.Achar(Of Label)(Titulo, "lbl_Fornecedor").Text
+                Titulo.Close()
+            End Sub)
+        Assert.Equal("5 FORNECEDOR CINCO", Devolvido)
+    End Sub
 
     <Fact>
     Public Sub Pesquisa_de_enderecos_de_entrega_da_nota_de_entrada_lista_os_do_fornecedor_e_devolve_o_escolhido()

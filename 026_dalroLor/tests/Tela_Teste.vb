@@ -12,6 +12,9 @@ Imports dalroLor
 ''' </summary>
 Friend Module Tela_Teste
 
+    ''' <summary>A dialog the test works itself (a search it picks a row in), which Executar leaves open.</summary>
+    Public Conduzido As Form
+
     Public Function Executar(Acao As Action) As List(Of String)
         Dim Mostradas As New List(Of String)
         Dim Falha As Exception = Nothing
@@ -23,7 +26,7 @@ Friend Module Tela_Teste
                                                                          Caixa.Close()
                                                                      Next
                                                                      ' The program's own dialogs (its error screen among them) are closed too.
-                                                                     For Each Dialogo In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToArray()
+                                                                     For Each Dialogo In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal AndAlso f IsNot Conduzido).ToArray()
                                                                          Mostradas.Add(Dialogo.Text)
                                                                          Dialogo.Close()
                                                                      Next
