@@ -149,6 +149,9 @@ namespace MivorioPequenasEmpresasDocumento.Tests
                 var cnpj = operacao.Descendants().First(e => e.Name.LocalName == "Cnpj").Value;
                 var nota = new XElement(ns + "ListaNfse", new XElement(ns + "CompNfse", new XElement(ns + "Nfse", new XElement(ns + "InfNfse",
                     new XElement(ns + "Numero", numero), new XElement(ns + "ChaveAcesso", cnpj + numero.ToString("D10"))))));
+                if (operacao.Name.LocalName == "CancelarNfse")
+                    nota = new XElement(ns + "RetCancelamento", new XElement(ns + "NfseCancelamento", new XElement(ns + "ConfirmacaoCancelamento", new XElement(ns + "Pedido",
+                        new XElement(ns + "InfPedidoCancelamento", new XElement(ns + "ChaveAcesso", operacao.Descendants().First(e => e.Name.LocalName == "ChaveAcesso").Value))))));
                 return LocalResponse.Text(200, new XElement(soap + "Envelope", new XElement(soap + "Body", new XElement(ns + (operacao.Name.LocalName + "Response"),
                     new XElement(ns + (operacao.Name.LocalName + "Result"), nota)))).ToString(), "text/xml; charset=utf-8");
             }
@@ -166,6 +169,20 @@ namespace MivorioPequenasEmpresasDocumento.Tests
 
                 Assert.Empty(retorno.Mensagens);
                 Assert.Equal("112223330001810000000001", retorno.Protocolo);
+            }
+        }
+
+        /// <summary>Marialva lê da consulta do lote a chave da nota e do cancelamento a chave confirmada.</summary>
+        [Fact]
+        public void A_consulta_e_o_cancelamento_do_Elotech_voltam_com_a_chave_da_nota()
+        {
+            using (var servico = new ServicoNfse())
+            {
+                var nfse = new NFSE(MunicipioNFSe.MarialvaPR, CertificadoTeste.Certificado, Ambiente.Homologacao, new NFSEConfiguracao { EnderecoWsdl = servico.BaseUrl });
+                var prestador = NFSeSchemasTests.Nota().Prestador;
+
+                Assert.Equal("112223330001810000000001", nfse.Consultar(new NFSEConsultar { Prestador = prestador, Lote = "5" }).Protocolo);
+                Assert.Equal("CHAVE-77", nfse.Cancelar(new NFSECancelar { Prestador = prestador, Numero = "77", Protocolo = "CHAVE-77" }).Protocolo);
             }
         }
 
@@ -190,7 +207,7 @@ namespace MivorioPequenasEmpresasDocumento.Tests
         /// <summary>
         /// O serviço SOAP (document/literal) do provedor nesta máquina: o endereço fixo do provedor é
         /// levado a ele (WebRequest.RegisterPrefix). Cada operação, de tantos parâmetros texto quantos
-        /// dados, guarda o pedido e devolve as suas respostas pela ordem, a última daí em diante.
+        /// dados (ou na forma http://tempuri.org/ dos proxies), guarda o pedido e devolve as suas respostas pela ordem, a última daí em diante.
         /// </summary>
         private sealed class Servico : LocalApiServer, IWebRequestCreate
         {
@@ -228,11 +245,14 @@ namespace MivorioPequenasEmpresasDocumento.Tests
                         string.Concat(operacoes.Select(o => "<operation name=\"" + o + "\"><soap:operation soapAction=\"urn:t/" + o + "\" style=\"document\"/>" +
                             "<input><soap:body use=\"literal\"/></input><output><soap:body use=\"literal\"/></output></operation>")) +
                         "</binding><service name=\"" + nome + "\"><port name=\"B\" binding=\"tns:B\"><soap:address location=\"" + BaseUrl + "\"/></port></service></definitions>", "text/xml");
-                var operacao = pedido.Header("SOAPAction").Trim('"').Substring("urn:t/".Length);
+                var acao = pedido.Header("SOAPAction").Trim('"');
+                var operacao = acao.Substring(acao.LastIndexOf('/') + 1);
+                var ns = acao.StartsWith("urn:t/") ? "urn:t" : "http://tempuri.org/";
+                var r = ns == "urn:t" ? "r" : operacao + "Result";
                 var fila = respostas[operacao];
                 Pedidos.Add(new KeyValuePair<string, string>(operacao, pedido.Body));
-                return LocalResponse.Text(200, "<soap:Envelope xmlns:soap=\"http://schemas.xmlsoap.org/soap/envelope/\"><soap:Body><" + operacao + "Response xmlns=\"urn:t\"><r>" +
-                    SecurityElement.Escape(fila.Count > 1 ? fila.Dequeue() : fila.Peek()) + "</r></" + operacao + "Response></soap:Body></soap:Envelope>", "text/xml; charset=utf-8");
+                return LocalResponse.Text(200, "<soap:Envelope xmlns:soap=\"http://schemas.xmlsoap.org/soap/envelope/\"><soap:Body><" + operacao + "Response xmlns=\"" + ns + "\"><" + r + ">" +
+                    SecurityElement.Escape(fila.Count > 1 ? fila.Dequeue() : fila.Peek()) + "</" + r + "></" + operacao + "Response></soap:Body></soap:Envelope>", "text/xml; charset=utf-8");
             }
         }
 
@@ -260,6 +280,24 @@ namespace MivorioPequenasEmpresasDocumento.Tests
 
                 Assert.Equal(new[] { situacao, situacao, consulta }.Where(o => o != null), servico.Pedidos.Select(p => p.Key));
                 Assert.All(servico.Pedidos, p => Assert.Contains("PROT-77", p.Value));
+            }
+        }
+
+        /// <summary>O proxy do Isse e o do cancelamento de Imperatriz dão a resposta do serviço em texto, que o provedor lê.</summary>
+        [Theory]
+        [InlineData("NotaIsse", "https://nfse-ws.ecity.maringa.pr.gov.br/", "EnviarLoteRpsSincrono")]
+        [InlineData("NfseImperatriz", "http://stm.imperatriz.d2ti.com.br/", "executar")]
+        public void O_proxy_da_a_resposta_em_texto(string provedor, string endereco, string operacao)
+        {
+            var resposta = "<EnviarLoteRpsSincronoResposta><ListaMensagemRetorno><MensagemRetorno><Codigo>E10</Codigo><Mensagem>RPS já informado</Mensagem>" +
+                "</MensagemRetorno></ListaMensagemRetorno></EnviarLoteRpsSincronoResposta>";
+
+            using (new Servico(endereco, null, 0, new Dictionary<string, Queue<string>> { [operacao] = new Queue<string>(new[] { resposta }) }))
+            {
+                var nota = Provedor(provedor);
+                var retorno = operacao == "executar" ? nota.Cancelar(new NFSECancelar { Prestador = NFSeSchemasTests.Nota().Prestador, Numero = "77" }) : nota.Transmitir(NFSeSchemasTests.Nota());
+
+                Assert.Contains(resposta, new[] { retorno.Xml, retorno.XmlConsulta });
             }
         }
     }

@@ -3,10 +3,14 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos.MarialvaElotech
 {
     public partial class CancelarNfseResposta
     {
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Elotech203.ListaMensagemRetorno))]
+        [System.Xml.Serialization.XmlElement("RetCancelamento", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Elotech203.tcRetCancelamento))]
         public object Item { get; set; }
     }
     public partial class ConsultarLoteRpsResposta
     {
+        [System.Xml.Serialization.XmlElement("ListaNfse", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Elotech203.ConsultarLoteRpsRespostaListaNfse))]
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Elotech203.ListaMensagemRetorno))]
         public object Item { get; set; }
     }
     /// <summary>Cliente SOAP do serviço (proxy), com os métodos que o código chama; o endereço vem de Url.</summary>

@@ -6,10 +6,10 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos.NfseImperatriz_Cancelam
     public partial class CancelamentoNFSeService : System.Web.Services.Protocols.SoapHttpClientProtocol
     {
         [System.Web.Services.Protocols.SoapDocumentMethod("http://tempuri.org/executar", RequestNamespace = "http://tempuri.org/", ResponseNamespace = "http://tempuri.org/", Use = System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle = System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]
-        public object executar(string p0, string p1)
+        public string executar(string p0, string p1)
         {
             var results = Invoke("executar", new object[] { p0, p1 });
-            return (object)results[0];
+            return (string)results[0];
         }
     }
 }

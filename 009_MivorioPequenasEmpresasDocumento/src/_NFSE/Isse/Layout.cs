@@ -6,22 +6,22 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Isse
     public partial class NfseServicesService : System.Web.Services.Protocols.SoapHttpClientProtocol
     {
         [System.Web.Services.Protocols.SoapDocumentMethod("http://tempuri.org/CancelarNfse", RequestNamespace = "http://tempuri.org/", ResponseNamespace = "http://tempuri.org/", Use = System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle = System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]
-        public object CancelarNfse(string p0)
+        public string CancelarNfse(string p0)
         {
             var results = Invoke("CancelarNfse", new object[] { p0 });
-            return (object)results[0];
+            return (string)results[0];
         }
         [System.Web.Services.Protocols.SoapDocumentMethod("http://tempuri.org/ConsultarLoteRps", RequestNamespace = "http://tempuri.org/", ResponseNamespace = "http://tempuri.org/", Use = System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle = System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]
-        public object ConsultarLoteRps(string p0)
+        public string ConsultarLoteRps(string p0)
         {
             var results = Invoke("ConsultarLoteRps", new object[] { p0 });
-            return (object)results[0];
+            return (string)results[0];
         }
         [System.Web.Services.Protocols.SoapDocumentMethod("http://tempuri.org/EnviarLoteRpsSincrono", RequestNamespace = "http://tempuri.org/", ResponseNamespace = "http://tempuri.org/", Use = System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle = System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]
-        public object EnviarLoteRpsSincrono(string p0)
+        public string EnviarLoteRpsSincrono(string p0)
         {
             var results = Invoke("EnviarLoteRpsSincrono", new object[] { p0 });
-            return (object)results[0];
+            return (string)results[0];
         }
     }
 }
