@@ -103,8 +103,16 @@ namespace MivorioPequenasEmpresasDocumento.Tests
         [InlineData("NotaNotaLegal", "GetMensagensRetorno", "ConsultarLoteRpsResposta", "")]
         [InlineData("NotaNotaLegal", "GetMensagensRetorno", "GerarNfseResposta", "")]
         [InlineData("NotaProdata", "GetMensagensRetorno", "EnviarLoteRpsResposta", "")]
+        [InlineData("NotaProdata", "GetMensagensRetorno", "CancelarNfseResposta", "")]
+        [InlineData("NotaProdata", "GetMensagensRetorno", "ConsultarNfseRpsResposta", "")]
+        [InlineData("NotaBhIss", "GetMensagensRetorno", "CancelarNfseResposta", "")]
+        [InlineData("NotaBhIss", "GetMensagensRetorno", "ConsultarLoteRpsResposta", "")]
+        [InlineData("NotaDbSeller", "GetMensagensRetorno", "ConsultarLoteRpsResposta", "urn:DBSeller")]
+        [InlineData("NotaJossense", "GetItens", "ConsultarLoteRpsResposta", "http:/www.abrasf.org.br/nfse.xsd")]
+        [InlineData("NotaJossense", "GetItens", "ConsultarSituacaoLoteRpsResposta", "http:/www.abrasf.org.br/nfse.xsd")]
         [InlineData("NotaNfseVitoria", "GetMensagensRetorno", "ConsultarLoteRpsResposta", "http://www.abrasf.org.br/nfse.xsd", "ListaMensagemRetornoLote")]
         [InlineData("NotaNotaLegal", "GetMensagensRetorno", "ConsultarLoteRpsResposta", "", "ListaMensagemRetornoLote")]
+        [InlineData("NotaBhIss", "GetMensagensRetorno", "ConsultarLoteRpsResposta", "", "ListaMensagemRetornoLote")]
         public void A_recusa_volta_com_as_mensagens_do_servico(string provedor, string metodo, string raiz, string ns, string lista = "ListaMensagemRetorno")
         {
             var resposta = "<" + raiz + " xmlns=\"" + ns + "\"><" + lista + "><MensagemRetorno><Codigo>E10</Codigo><Mensagem>RPS já informado</Mensagem>" +
@@ -126,6 +134,8 @@ namespace MivorioPequenasEmpresasDocumento.Tests
         [InlineData("NotaNfseVitoria", "http://www.abrasf.org.br/nfse.xsd")]
         [InlineData("NotaNotaIsIss", "")]
         [InlineData("NotaNotaLegal", "")]
+        [InlineData("NotaBhIss", "")]
+        [InlineData("NotaDbSeller", "urn:DBSeller")]
         public void A_consulta_do_lote_com_as_notas_fica_em_Xml(string provedor, string ns)
         {
             var resposta = "<ConsultarLoteRpsResposta xmlns=\"" + ns + "\"><ListaNfse><CompNfse /></ListaNfse></ConsultarLoteRpsResposta>";
@@ -133,6 +143,15 @@ namespace MivorioPequenasEmpresasDocumento.Tests
 
             Assert.Empty((Dictionary<string, string>)Chamar(nota, "GetMensagensRetorno", resposta));
             Assert.Equal(resposta, NFSeSchemasTests.Xml(nota));
+        }
+
+        /// <summary>A situação do lote do Jossense sem mensagens (número e situação) não é recusa.</summary>
+        [Fact]
+        public void A_situacao_do_lote_sem_mensagens_nao_e_recusa()
+        {
+            var resposta = "<ConsultarSituacaoLoteRpsResposta xmlns=\"http:/www.abrasf.org.br/nfse.xsd\"><NumeroLote>5</NumeroLote><Situacao>4</Situacao></ConsultarSituacaoLoteRpsResposta>";
+
+            Assert.Empty((Dictionary<string, string>)Chamar(Provedor("NotaJossense"), "GetItens", resposta));
         }
 
         /// <summary>Serviço NFS-e local na forma SOAP dos proxies (http://tempuri.org/): à emissão síncrona

@@ -29,6 +29,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaJossense.Clas
     [System.Xml.Serialization.XmlRoot(Namespace = "http:/www.abrasf.org.br/nfse.xsd", IsNullable = false)]
     public partial class ConsultarLoteRpsResposta
     {
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaJossense.Class.ListaMensagemRetorno))]
         public object Item { get; set; }
     }
     [System.Xml.Serialization.XmlType(Namespace = "http:/www.abrasf.org.br/nfse.xsd")]
@@ -42,6 +43,9 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaJossense.Clas
     [System.Xml.Serialization.XmlRoot(Namespace = "http:/www.abrasf.org.br/nfse.xsd", IsNullable = false)]
     public partial class ConsultarSituacaoLoteRpsResposta
     {
+        [System.Xml.Serialization.XmlElement("NumeroLote", typeof(string))]
+        [System.Xml.Serialization.XmlElement("Situacao", typeof(sbyte))]
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaJossense.Class.ListaMensagemRetorno))]
         public object[] Items { get; set; }
     }
     [System.Xml.Serialization.XmlType(Namespace = "http:/www.abrasf.org.br/nfse.xsd")]

@@ -10,6 +10,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.BhIss.Resources.C
     }
     public partial class CancelarNfseResposta
     {
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.BhIss.Resources.Class.ListaMensagemRetorno))]
         public object Item { get; set; }
     }
     public partial class ConsultarLoteRpsEnvio
@@ -19,6 +20,9 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.BhIss.Resources.C
     }
     public partial class ConsultarLoteRpsResposta
     {
+        [System.Xml.Serialization.XmlElement("ListaNfse", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.BhIss.Resources.Class.ConsultarLoteRpsRespostaListaNfse))]
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.BhIss.Resources.Class.ListaMensagemRetorno))]
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetornoLote", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.BhIss.Resources.Class.ListaMensagemRetornoLote))]
         public object Item { get; set; }
     }
     public partial class ConsultarLoteRpsRespostaListaNfse
@@ -74,8 +78,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.BhIss.Resources.C
     public partial class ListaMensagemRetornoMensagemRetorno
     {
         public string Codigo { get; set; }
-        public object Mensagem { get; set; }
-        public object Correcao { get; set; }
+        public string Mensagem { get; set; }
+        public string Correcao { get; set; }
     }
     [System.Xml.Serialization.XmlType(Namespace = "http://www.w3.org/2000/09/xmldsig#")]
     [System.Xml.Serialization.XmlRoot("Signature", Namespace = "http://www.w3.org/2000/09/xmldsig#", IsNullable = false)]

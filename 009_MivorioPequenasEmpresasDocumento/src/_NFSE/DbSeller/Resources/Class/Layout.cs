@@ -18,6 +18,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.DbSeller.Resource
     [System.Xml.Serialization.XmlRoot(Namespace = "urn:DBSeller", IsNullable = false)]
     public partial class ConsultarLoteRpsResposta
     {
+        [System.Xml.Serialization.XmlElement("ListaNfse", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.DbSeller.Resources.Class.ConsultarLoteRpsRespostaListaNfse))]
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.DbSeller.Resources.Class.ListaMensagemRetorno))]
         public object Item { get; set; }
     }
     [System.Xml.Serialization.XmlType(Namespace = "urn:DBSeller")]

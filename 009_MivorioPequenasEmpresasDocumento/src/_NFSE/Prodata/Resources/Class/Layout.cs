@@ -10,7 +10,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Prodata.Resources
     }
     public partial class CancelarNfseResposta
     {
-        public object Item { get; set; }
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Prodata.Resources.Class.ListaMensagemRetorno))]
+        public object[] Item { get; set; }
     }
     public partial class ConsultarLoteRpsEnvio
     {
@@ -19,7 +20,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Prodata.Resources
     }
     public partial class ConsultarNfseRpsResposta
     {
-        public object Item { get; set; }
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Prodata.Resources.Class.ListaMensagemRetorno))]
+        public object[] Item { get; set; }
     }
     public partial class EnviarLoteRpsEnvio
     {
