@@ -155,7 +155,8 @@ namespace MivorioPequenasEmpresasDocumento.Tests
         }
 
         /// <summary>Serviço NFS-e local na forma SOAP dos proxies (http://tempuri.org/): à emissão síncrona
-        /// (GerarNfse, EnviarLoteRpsSincrono) responde a nota que dá ao RPS recebido, com número e chave.</summary>
+        /// (GerarNfse, EnviarLoteRpsSincrono) responde a nota que dá ao RPS recebido, com número e chave
+        /// (em texto, outputXML, ao RPS que vem em texto, nfseDadosMsg).</summary>
         private sealed class ServicoNfse : LocalApiServer
         {
             private int ultimaNfse;
@@ -164,13 +165,16 @@ namespace MivorioPequenasEmpresasDocumento.Tests
             {
                 XNamespace soap = "http://schemas.xmlsoap.org/soap/envelope/", ns = "http://tempuri.org/";
                 var operacao = XDocument.Parse(request.Body).Root.Element(soap + "Body").Elements().Single();
+                var dados = operacao.Descendants(ns + "nfseDadosMsg").SingleOrDefault();
                 var numero = Interlocked.Increment(ref ultimaNfse);
-                var cnpj = operacao.Descendants().First(e => e.Name.LocalName == "Cnpj").Value;
+                var cnpj = (dados != null ? XElement.Parse(dados.Value) : operacao).Descendants().First(e => e.Name.LocalName == "Cnpj").Value;
                 var nota = new XElement(ns + "ListaNfse", new XElement(ns + "CompNfse", new XElement(ns + "Nfse", new XElement(ns + "InfNfse",
                     new XElement(ns + "Numero", numero), new XElement(ns + "ChaveAcesso", cnpj + numero.ToString("D10"))))));
                 if (operacao.Name.LocalName == "CancelarNfse")
                     nota = new XElement(ns + "RetCancelamento", new XElement(ns + "NfseCancelamento", new XElement(ns + "ConfirmacaoCancelamento", new XElement(ns + "Pedido",
                         new XElement(ns + "InfPedidoCancelamento", new XElement(ns + "ChaveAcesso", operacao.Descendants().First(e => e.Name.LocalName == "ChaveAcesso").Value))))));
+                if (dados != null)
+                    nota = new XElement(ns + "outputXML", nota.ToString());
                 return LocalResponse.Text(200, new XElement(soap + "Envelope", new XElement(soap + "Body", new XElement(ns + (operacao.Name.LocalName + "Response"),
                     new XElement(ns + (operacao.Name.LocalName + "Result"), nota)))).ToString(), "text/xml; charset=utf-8");
             }
@@ -202,6 +206,21 @@ namespace MivorioPequenasEmpresasDocumento.Tests
 
                 Assert.Equal("112223330001810000000001", nfse.Consultar(new NFSEConsultar { Prestador = prestador, Lote = "5" }).Protocolo);
                 Assert.Equal("CHAVE-77", nfse.Cancelar(new NFSECancelar { Prestador = prestador, Numero = "77", Protocolo = "CHAVE-77" }).Protocolo);
+            }
+        }
+
+        /// <summary>O Sinsoft lê o texto de saída (outputXML) da resposta do GerarNfse.</summary>
+        [Fact]
+        public void O_envio_do_Sinsoft_volta_com_a_nota_gerada()
+        {
+            using (var servico = new ServicoNfse())
+            {
+                var dados = NFSeSchemasTests.Nota();
+                dados.Prestador.CodigoMunicipio = 4307203;
+
+                var retorno = new NFSE(MunicipioNFSe.ErvalVelho, CertificadoTeste.Certificado, Ambiente.Homologacao, new NFSEConfiguracao { EnderecoWsdl = servico.BaseUrl }).Transmitir(dados);
+
+                Assert.Contains("<ChaveAcesso>112223330001810000000001</ChaveAcesso>", retorno.Xml);
             }
         }
 

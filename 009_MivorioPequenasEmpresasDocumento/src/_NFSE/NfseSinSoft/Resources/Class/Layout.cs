@@ -5,7 +5,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseSinSoft.Resou
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseSinSoft.Resources.Class.tcPedidoCancelamento Pedido { get; set; }
     }
-    public partial class CancelarNfseResposta
+    public partial class CancelarNfseResposta : global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaNfseSinsoft.Output
     {
     }
     public partial class ConsultarLoteRpsEnvio
@@ -21,14 +21,14 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseSinSoft.Resou
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseSinSoft.Resources.Class.tcIdentificacaoRps IdentificacaoRps { get; set; }
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseSinSoft.Resources.Class.tcIdentificacaoPrestador Prestador { get; set; }
     }
-    public partial class ConsultarNfseRpsResposta
+    public partial class ConsultarNfseRpsResposta : global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaNfseSinsoft.Output
     {
     }
     public partial class GerarNfseEnvio
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseSinSoft.Resources.Class.tcDeclaracaoPrestacaoServico Rps { get; set; }
     }
-    public partial class GerarNfseResposta
+    public partial class GerarNfseResposta : global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaNfseSinsoft.Output
     {
     }
     public enum ItemChoiceType
