@@ -123,7 +123,7 @@ namespace MivorioPequenasEmpresasDocumento.Tests
             Assert.StartsWith("RPS já informado", Assert.Contains("E10", mensagens));
         }
 
-        /// <summary>A consulta do lote que volta com as notas (ListaNfse) deixa a resposta em Xml.</summary>
+        /// <summary>A consulta do lote que volta com as notas (ListaNfse), e o cancelamento confirmado, deixam a resposta em Xml.</summary>
         [Theory]
         [InlineData("NotaAgili", "")]
         [InlineData("NotaNatalense", "")]
@@ -136,9 +136,13 @@ namespace MivorioPequenasEmpresasDocumento.Tests
         [InlineData("NotaNotaLegal", "")]
         [InlineData("NotaBhIss", "")]
         [InlineData("NotaDbSeller", "urn:DBSeller")]
-        public void A_consulta_do_lote_com_as_notas_fica_em_Xml(string provedor, string ns)
+        [InlineData("NotaNatalense", "", "CancelarNfseResposta", "<Cancelamento><Confirmacao /></Cancelamento>")]
+        [InlineData("NotaPublica", "", "CancelarNfseResposta", "<Cancelamento><Confirmacao /></Cancelamento>")]
+        [InlineData("NotaSaoLeopoldo", "", "CancelarNfseResposta", "<Cancelamento><Confirmacao /></Cancelamento>")]
+        [InlineData("NotaNfseVitoria", "http://www.abrasf.org.br/nfse.xsd", "CancelarNfseResposta", "<RetCancelamento><NfseCancelamento /></RetCancelamento>")]
+        public void A_consulta_do_lote_com_as_notas_fica_em_Xml(string provedor, string ns, string raiz = "ConsultarLoteRpsResposta", string corpo = "<ListaNfse><CompNfse /></ListaNfse>")
         {
-            var resposta = "<ConsultarLoteRpsResposta xmlns=\"" + ns + "\"><ListaNfse><CompNfse /></ListaNfse></ConsultarLoteRpsResposta>";
+            var resposta = "<" + raiz + " xmlns=\"" + ns + "\">" + corpo + "</" + raiz + ">";
             var nota = Provedor(provedor);
 
             Assert.Empty((Dictionary<string, string>)Chamar(nota, "GetMensagensRetorno", resposta));

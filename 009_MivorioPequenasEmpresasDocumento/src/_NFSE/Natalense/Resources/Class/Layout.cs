@@ -11,6 +11,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Natalense.Resourc
     public partial class CancelarNfseResposta
     {
         [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Natalense.Resources.Class.ListaMensagemRetorno))]
+        [System.Xml.Serialization.XmlElement("Cancelamento", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Natalense.Resources.Class.tcCancelamentoNfse))]
         public object Item { get; set; }
     }
     public partial class ConsultarLoteRpsEnvio

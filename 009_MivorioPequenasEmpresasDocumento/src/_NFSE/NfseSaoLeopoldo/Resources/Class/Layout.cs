@@ -13,6 +13,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseSaoLeopoldo.R
     public partial class CancelarNfseResposta
     {
         [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseSaoLeopoldo.Resources.Class.ListaMensagemRetorno))]
+        [System.Xml.Serialization.XmlElement("Cancelamento", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseSaoLeopoldo.Resources.Class.tcCancelamentoNfse))]
         public object Item { get; set; }
     }
     public partial class ConsultarLoteRpsEnvio

@@ -6,6 +6,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseVitoria.Resou
     public partial class CancelarNfseResposta
     {
         [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseVitoria.Resources.Class.ListaMensagemRetorno))]
+        [System.Xml.Serialization.XmlElement("RetCancelamento", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseVitoria.Resources.Class.tcRetCancelamento))]
         public object Item { get; set; }
     }
     [System.Xml.Serialization.XmlType(Namespace = "http://www.abrasf.org.br/nfse.xsd")]
