@@ -123,7 +123,7 @@ namespace MivorioPequenasEmpresasDocumento.Tests
             Assert.StartsWith("RPS já informado", Assert.Contains("E10", mensagens));
         }
 
-        /// <summary>A consulta do lote que volta com as notas (ListaNfse), e o cancelamento confirmado, deixam a resposta em Xml.</summary>
+        /// <summary>A consulta do lote que volta com as notas (ListaNfse), o cancelamento confirmado e a situação do lote deixam a resposta em Xml.</summary>
         [Theory]
         [InlineData("NotaAgili", "")]
         [InlineData("NotaNatalense", "")]
@@ -140,6 +140,7 @@ namespace MivorioPequenasEmpresasDocumento.Tests
         [InlineData("NotaPublica", "", "CancelarNfseResposta", "<Cancelamento><Confirmacao /></Cancelamento>")]
         [InlineData("NotaSaoLeopoldo", "", "CancelarNfseResposta", "<Cancelamento><Confirmacao /></Cancelamento>")]
         [InlineData("NotaNfseVitoria", "http://www.abrasf.org.br/nfse.xsd", "CancelarNfseResposta", "<RetCancelamento><NfseCancelamento /></RetCancelamento>")]
+        [InlineData("NotaBhIss", "", "ConsultarSituacaoLoteRpsResposta", "<NumeroLote>5</NumeroLote><Situacao>4</Situacao>")]
         public void A_consulta_do_lote_com_as_notas_fica_em_Xml(string provedor, string ns, string raiz = "ConsultarLoteRpsResposta", string corpo = "<ListaNfse><CompNfse /></ListaNfse>")
         {
             var resposta = "<" + raiz + " xmlns=\"" + ns + "\">" + corpo + "</" + raiz + ">";

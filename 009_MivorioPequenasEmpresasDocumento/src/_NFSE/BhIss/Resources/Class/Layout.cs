@@ -30,6 +30,9 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.BhIss.Resources.C
     }
     public partial class ConsultarSituacaoLoteRpsResposta
     {
+        [System.Xml.Serialization.XmlElement("NumeroLote", typeof(string))]
+        [System.Xml.Serialization.XmlElement("Situacao", typeof(sbyte))]
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.BhIss.Resources.Class.ListaMensagemRetorno))]
         public object[] Items { get; set; }
     }
     public partial class ConsultarSituacaoLoteRpsRespostaItems
