@@ -231,7 +231,7 @@ namespace MivorioEmpresarialIntegracaoSynS.Tests
             contexto.Inserir(new LancamentoPdv
             {
                 CodigoPdv = 15, CodigoEmpresa = 1, CodigoFilial = 1, DataEmissao = new DateTime(2024, 3, 8), DataCupomFiscal = new DateTime(2024, 3, 8),
-                NumeroDocumento = "55", NumeroCupomFiscal = 55, CodigoImpressora = 2, CodigoCliente = 30, CodigoFormaPagamento = 3, CodigoStatus = 4,
+                NumeroDocumento = "55", NumeroCupomFiscal = 55, CodigoImpressora = 2, CodigoCliente = 30, CodigoFormaPagamento = 3, CodigoStatus = 2,
                 ValorTotalCupom = 20m, NumeroChaveNfe = "43240312345678000190650010000000551000000550"
             });
             contexto.Inserir(new LancamentoPdvItens
@@ -260,6 +260,7 @@ namespace MivorioEmpresarialIntegracaoSynS.Tests
                 var linhas = Linhas();
                 Assert.Equal(new[] { "A", "B", "C", "D", "E", "F", "G", "H" }, linhas.Select(x => x.Split(';')[0]).ToArray());
                 Assert.StartsWith("C;12.345.678/0001-90;123.456.789-09;55;55;NFCE;1;;08/03/2024;08/03/2024;20;0,00;0,00;0,00;0,00;65;", linhas[2]);
+                Assert.EndsWith(";15;0;0;;;;;0", linhas[2]); // regular, not cancelled (a cancelled sale has CD_STATUS 4)
                 Assert.Equal("D;5102;1;20;20;17;3,4;0,00;0,00", linhas[3]);
                 Assert.Equal("F;1;100;5102;20;20;2,000000;1;1,65;0,33000;01;1;0;0,00000;01", linhas[5]);
                 Assert.Equal("H;00;55;001;08/04/2024;10", linhas[7]);

@@ -1,17 +1,17 @@
 namespace Mivorio.Empresarial.Utilitarios.Enums.Faturamento
 {
     /// <summary>
-    /// Status of an entry (CD_STATUS of the invoices, notes and PDV sales); 2 is the cancelled status
-    /// the program's SQL filters out (CD_STATUS &lt;&gt; 2). The members are those the callers name.
+    /// Status of an entry (CD_STATUS of the invoices, notes and PDV sales); 2 is a finished entry and 4
+    /// a cancelled one (a PDV sale is cancelled when CD_STATUS = 4). The members are those the callers name.
     /// </summary>
     public enum EStatusLancamento
     {
         /// <summary>No status yet: an entry not saved.</summary>
         Indefinido = 0,
         Normal = 1,
-        Cancelado = 2,
+        Cancelado = 4,
         Excluido = 3,
-        Finalizado = 4,
+        Finalizado = 2,
         Autorizada = 5,
         DevolucaoVenda = 6,
         PagamentoRecalculado = 7,
@@ -19,7 +19,7 @@ namespace Mivorio.Empresarial.Utilitarios.Enums.Faturamento
         // The names 026's screens test. Their values follow 026's own SQL on CD_STATUS of
         // TBL_NOTAS_FATURAMENTO and TBL_NOTAS_EMITIDAS: a new entry is written with 1, invoicing
         // writes 2 (with DT_SAIDA), cancelling or a denied NF-e writes 4. These share values with
-        // the members above (Cancelado = 2 and Finalizado = 4 are read so by other parts).
+        // the members above (Finalizado = 2, Cancelado = 4).
 
         /// <summary>Not saved yet: the entry is being added.</summary>
         Add = 0,
