@@ -12,6 +12,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss
     using System.Net;
     using System.Net.Security;
     using System.Security.Cryptography.X509Certificates;
+    using CodigosEstados = Mivorio.PequenasEmpresas.Utils.Resources.Enums.UnidadeFederativa;
 
     internal sealed class NotaSimpliss : NotaEletronicaServico
     {
