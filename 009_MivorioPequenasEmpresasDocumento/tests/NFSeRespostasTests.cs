@@ -3,7 +3,6 @@ using System.Collections.Generic;
 using System.Linq;
 using System.Net;
 using System.Reflection;
-using System.Security;
 using System.Threading;
 using System.Xml.Linq;
 using LocalApi;
@@ -180,8 +179,7 @@ namespace MivorioPequenasEmpresasDocumento.Tests
                         new XElement(ns + "InfPedidoCancelamento", new XElement(ns + "ChaveAcesso", operacao.Descendants().First(e => e.Name.LocalName == "ChaveAcesso").Value))))));
                 if (dados != null)
                     nota = new XElement(ns + "outputXML", nota.ToString());
-                return LocalResponse.Text(200, new XElement(soap + "Envelope", new XElement(soap + "Body", new XElement(ns + (operacao.Name.LocalName + "Response"),
-                    new XElement(ns + (operacao.Name.LocalName + "Result"), nota)))).ToString(), "text/xml; charset=utf-8");
+                return SefazSvrs.Soap(soap, ns + (operacao.Name.LocalName + "Response"), new XElement(ns + (operacao.Name.LocalName + "Result"), nota));
             }
         }
 
@@ -290,12 +288,11 @@ namespace MivorioPequenasEmpresasDocumento.Tests
                         "</binding><service name=\"" + nome + "\"><port name=\"B\" binding=\"tns:B\"><soap:address location=\"" + BaseUrl + "\"/></port></service></definitions>", "text/xml");
                 var acao = pedido.Header("SOAPAction").Trim('"');
                 var operacao = acao.Substring(acao.LastIndexOf('/') + 1);
-                var ns = acao.StartsWith("urn:t/") ? "urn:t" : "http://tempuri.org/";
+                XNamespace ns = acao.StartsWith("urn:t/") ? "urn:t" : "http://tempuri.org/";
                 var r = ns == "urn:t" ? "r" : operacao + "Result";
                 var fila = respostas[operacao];
                 Pedidos.Add(new KeyValuePair<string, string>(operacao, pedido.Body));
-                return LocalResponse.Text(200, "<soap:Envelope xmlns:soap=\"http://schemas.xmlsoap.org/soap/envelope/\"><soap:Body><" + operacao + "Response xmlns=\"" + ns + "\"><" + r + ">" +
-                    SecurityElement.Escape(fila.Count > 1 ? fila.Dequeue() : fila.Peek()) + "</" + r + "></" + operacao + "Response></soap:Body></soap:Envelope>", "text/xml; charset=utf-8");
+                return SefazSvrs.Soap("http://schemas.xmlsoap.org/soap/envelope/", ns + (operacao + "Response"), new XElement(ns + r, fila.Count > 1 ? fila.Dequeue() : fila.Peek()));
             }
         }
 
