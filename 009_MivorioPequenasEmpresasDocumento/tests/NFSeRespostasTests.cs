@@ -30,7 +30,7 @@ namespace MivorioPequenasEmpresasDocumento.Tests
             return provedor;
         }
 
-        private static object Chamar(object provedor, string metodo, object resposta)
+        internal static object Chamar(object provedor, string metodo, object resposta)
         {
             try
             {

@@ -281,15 +281,8 @@ namespace MivorioPequenasEmpresasDocumento.Tests
         public void O_pedido_de_situacao_do_lote_de_Caxias_vai_sem_declaracao_XML()
         {
             var dados = new NFSEConsultar { Protocolo = "5", Prestador = Nota().Prestador };
-            string corpo;
-            try
-            {
-                corpo = (string)((object[])typeof(NotaEletronicaServico).GetMethod("GetWebMethodParamsConsultar", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(Provedor("NotaNfseCaxias"), new object[] { dados })).Single();
-            }
-            catch (TargetInvocationException e)
-            {
-                throw e.InnerException;
-            }
+
+            var corpo = (string)((object[])NFSeRespostasTests.Chamar(Provedor("NotaNfseCaxias"), "GetWebMethodParamsConsultar", dados)).Single();
 
             Assert.DoesNotContain("<?xml", corpo);
         }
