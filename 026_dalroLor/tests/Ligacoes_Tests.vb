@@ -307,8 +307,8 @@ Public Class Ligacoes_Tests
 
     ''' <summary>The program's default instance of a screen (My.Forms), which the screens name by their class.</summary>
     Private Shared Function Padrao(Nome As String) As Form
-        Dim Formularios = GetType(frm_Principal).Assembly.GetType("dalroLor.My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Nothing)
-        Return CType(Formularios.GetType().GetProperty(Nome).GetValue(Formularios), Form)
+        Dim Forms = Tela_Teste.Formularios()
+        Return CType(Forms.GetType().GetProperty(Nome).GetValue(Forms), Form)
     End Function
 
     ''' <summary>The main window (Tela_Teste.Principal_Sem_Login's) shown: the parent of the screens that open the searches.</summary>

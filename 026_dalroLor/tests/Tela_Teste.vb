@@ -65,10 +65,14 @@ Friend Module Tela_Teste
         Return CType(GetType(frm_Principal).GetProperty("ErrorProvider", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(Principal), ErrorProvider)
     End Function
 
+    ''' <summary>The program's My.Forms, which holds the default instance of each screen.</summary>
+    Public Function Formularios() As Object
+        Return GetType(frm_Principal).Assembly.GetType("dalroLor.My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Nothing)
+    End Function
+
     Public Sub Definir_Principal(Principal As frm_Principal)
-        Dim Projeto = GetType(frm_Principal).Assembly.GetType("dalroLor.My.MyProject")
-        Dim Formularios = Projeto.GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Nothing)
-        Formularios.GetType().GetField("m_frm_Principal", BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).SetValue(Formularios, Principal)
+        Dim Forms = Formularios()
+        Forms.GetType().GetField("m_frm_Principal", BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).SetValue(Forms, Principal)
     End Sub
 
     ''' <summary>Raises a control's event as Windows Forms does, through its protected On... method.</summary>
