@@ -5,10 +5,6 @@ using System.Threading.Tasks;
 using Tecnologia.Domain.Entities;
 using Xunit;
 
-// Under Mono, test classes that load the library's dependencies side by side now and then fail with
-// "Method has zero rva"; they run one at a time, as in the other parts.
-[assembly: CollectionBehavior(DisableTestParallelization = true)]
-
 namespace Tecnologia.Application.Services.Tests
 {
     public class Cliente : Entity
