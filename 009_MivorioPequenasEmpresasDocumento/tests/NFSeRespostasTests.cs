@@ -3,7 +3,9 @@ using System.Collections.Generic;
 using System.Linq;
 using System.Net;
 using System.Reflection;
+using System.Security.Cryptography.Xml;
 using System.Threading;
+using System.Xml;
 using System.Xml.Linq;
 using LocalApi;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos;
@@ -12,6 +14,7 @@ using Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Resources.Class;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Resources.Class.Abstract;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Resources.Enums;
+using Mivorio.PequenasEmpresas.Utils;
 using Xunit;
 
 namespace MivorioPequenasEmpresasDocumento.Tests
@@ -255,17 +258,22 @@ namespace MivorioPequenasEmpresasDocumento.Tests
             private static Servico atual;
             private readonly string nome;
             private readonly int parametros;
+            private readonly bool xml;
             private readonly Dictionary<string, Queue<string>> respostas;
             public readonly List<KeyValuePair<string, string>> Pedidos = new List<KeyValuePair<string, string>>();
 
-            public Servico(string endereco, string nome, int parametros, Dictionary<string, Queue<string>> respostas)
+            public Servico(string endereco, string nome, int parametros, Dictionary<string, Queue<string>> respostas, bool xml = false)
             {
                 this.nome = nome;
                 this.parametros = parametros;
+                this.xml = xml;
                 this.respostas = respostas;
                 atual = this;
                 WebRequest.RegisterPrefix(endereco, this);
             }
+
+            /// <summary>Os parâmetros e a resposta são texto ou, com xml, um nó XML (XmlNode).</summary>
+            private string Tipo => xml ? "><s:complexType mixed=\"true\"><s:sequence><s:any/></s:sequence></s:complexType></s:element>" : " type=\"s:string\"/>";
 
             public WebRequest Create(Uri uri) => WebRequest.CreateHttp(atual.BaseUrl + uri.PathAndQuery.TrimStart('/'));
 
@@ -276,8 +284,8 @@ namespace MivorioPequenasEmpresasDocumento.Tests
                     return LocalResponse.Text(200, "<definitions xmlns=\"http://schemas.xmlsoap.org/wsdl/\" xmlns:soap=\"http://schemas.xmlsoap.org/wsdl/soap/\" " +
                         "xmlns:s=\"http://www.w3.org/2001/XMLSchema\" xmlns:tns=\"urn:t\" targetNamespace=\"urn:t\"><types><s:schema elementFormDefault=\"qualified\" targetNamespace=\"urn:t\">" +
                         string.Concat(operacoes.Select(o => "<s:element name=\"" + o + "\"><s:complexType><s:sequence>" +
-                            string.Concat(Enumerable.Range(0, parametros).Select(i => "<s:element name=\"p" + i + "\" type=\"s:string\"/>")) + "</s:sequence></s:complexType></s:element>" +
-                            "<s:element name=\"" + o + "Response\"><s:complexType><s:sequence><s:element name=\"r\" type=\"s:string\"/></s:sequence></s:complexType></s:element>")) +
+                            string.Concat(Enumerable.Range(0, parametros).Select(i => "<s:element name=\"p" + i + "\"" + Tipo)) + "</s:sequence></s:complexType></s:element>" +
+                            "<s:element name=\"" + o + "Response\"><s:complexType><s:sequence><s:element name=\"r\"" + Tipo + "</s:sequence></s:complexType></s:element>")) +
                         "</s:schema></types>" +
                         string.Concat(operacoes.Select(o => "<message name=\"" + o + "In\"><part name=\"parameters\" element=\"tns:" + o + "\"/></message>" +
                             "<message name=\"" + o + "Out\"><part name=\"parameters\" element=\"tns:" + o + "Response\"/></message>")) +
@@ -338,6 +346,41 @@ namespace MivorioPequenasEmpresasDocumento.Tests
                 var retorno = operacao == "executar" ? nota.Cancelar(new NFSECancelar { Prestador = NFSeSchemasTests.Nota().Prestador, Numero = "77" }) : nota.Transmitir(NFSeSchemasTests.Nota());
 
                 Assert.Contains(resposta, new[] { retorno.Xml, retorno.XmlConsulta });
+            }
+        }
+
+        /// <summary>
+        /// O elemento assinado sozinho (a assinatura que aponta o seu Id) tem o nome e o namespace que tem
+        /// no pedido: cada assinatura confere no pedido como o serviço o recebe (a mensagem do corpo SOAP,
+        /// ou o texto nfseDadosMsg).
+        /// </summary>
+        [Theory]
+        [InlineData(MunicipioNFSe.SistemaSimpliss, "https://wsblumenau.simplissweb.com.br/", "GerarNfse")]
+        [InlineData(MunicipioNFSe.SistemaSimpliss, "https://wsblumenau.simplissweb.com.br/", "CancelarNfse")]
+        [InlineData(MunicipioNFSe.BlumenauSC, "http://simpliss.teste/", "GerarNfse")]
+        [InlineData(MunicipioNFSe.BlumenauSC, "http://simpliss.teste/", "CancelarNfse")]
+        [InlineData(MunicipioNFSe.FozDoIguacu, "http://homologa.nfse.pmfi.pr.gov.br/", "CancelamentoNFSE")]
+        public void As_assinaturas_conferem_no_pedido_recebido(MunicipioNFSe municipio, string endereco, string operacao)
+        {
+            using (var servico = new Servico(endereco, "NFSEWS", 1, new Dictionary<string, Queue<string>> { [operacao] = new Queue<string>(new[] { "" }) }, municipio == MunicipioNFSe.FozDoIguacu))
+            {
+                var nfse = new NFSE(municipio, CertificadoTeste.Certificado, Ambiente.Homologacao, new NFSEConfiguracao { EnderecoWsdl = endereco });
+                if (operacao == "GerarNfse")
+                    nfse.Transmitir(NFSeSchemasTests.Nota());
+                else
+                    nfse.Cancelar(new NFSECancelar { Prestador = NFSeSchemasTests.Nota().Prestador, Numero = "77" });
+
+                var mensagem = XElement.Parse(servico.Pedidos.Single().Value).Elements().Last().Elements().Single();
+                var dados = mensagem.Descendants().SingleOrDefault(e => e.Name.LocalName == "nfseDadosMsg");
+                var pedido = XmlUtils.GetXmlDocument(dados?.Value ?? mensagem.ToString(SaveOptions.DisableFormatting));
+                var assinaturas = pedido.GetElementsByTagName("Signature", SignedXml.XmlDsigNamespaceUrl).Cast<XmlElement>().ToList();
+                Assert.NotEmpty(assinaturas);
+                foreach (var assinatura in assinaturas)
+                {
+                    var signedXml = new SignedXml(pedido);
+                    signedXml.LoadXml(assinatura);
+                    Assert.True(signedXml.CheckSignature(CertificadoTeste.Certificado, true), assinatura.ParentNode.Name);
+                }
             }
         }
     }

@@ -191,6 +191,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss.tcCpfCnpj CpfCnpj { get; set; }
         public string InscricaoMunicipal { get; set; }
     }
+    [System.Xml.Serialization.XmlRoot("InfDeclaracaoPrestacaoServico", Namespace = "http://tempuri.org/")]
     public partial class tcInfDeclaracaoPrestacaoServico
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss.tcInfRps Rps { get; set; }
@@ -204,6 +205,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss
         [System.Xml.Serialization.XmlAttribute]
         public string Id { get; set; }
     }
+    [System.Xml.Serialization.XmlRoot("InfPedidoCancelamento", Namespace = "http://tempuri.org/")]
     public partial class tcInfPedidoCancelamento
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss.tcIdentificacaoNfse IdentificacaoNfse { get; set; }

@@ -102,6 +102,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseNet.Resources
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseNet.Resources.Class.tcCpfCnpj CpfCnpj { get; set; }
     }
+    [System.Xml.Serialization.XmlRoot("InfPedidoCancelamento")]
     public partial class tcInfPedidoCancelamento
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseNet.Resources.Class.tcIdentificacaoNfse IdentificacaoNfse { get; set; }

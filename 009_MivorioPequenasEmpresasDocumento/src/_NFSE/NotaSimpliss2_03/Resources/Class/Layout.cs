@@ -117,6 +117,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss2_03.
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss2_03.Resources.Class.tcCpfCnpj CpfCnpj { get; set; }
         public string InscricaoMunicipal { get; set; }
     }
+    [System.Xml.Serialization.XmlRoot("InfDeclaracaoPrestacaoServico")]
     public partial class tcInfDeclaracaoPrestacaoServico
     {
         [System.Xml.Serialization.XmlAttribute]
@@ -130,6 +131,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss2_03.
         public global::System.DateTime Competencia { get; set; }
         public int IncentivoFiscal { get; set; }
     }
+    [System.Xml.Serialization.XmlRoot("InfPedidoCancelamento")]
     public partial class tcInfPedidoCancelamento
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss2_03.Resources.Class.tcIdentificacaoNfse IdentificacaoNfse { get; set; }
