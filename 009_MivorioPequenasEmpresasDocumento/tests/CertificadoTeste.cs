@@ -1,6 +1,9 @@
 using System;
 using System.IO;
+using System.Linq;
 using System.Security.Cryptography.X509Certificates;
+using System.Security.Cryptography.Xml;
+using System.Xml;
 using Org.BouncyCastle.Asn1.X509;
 using Org.BouncyCastle.Crypto.Generators;
 using Org.BouncyCastle.Crypto.Operators;
@@ -24,6 +27,19 @@ namespace MivorioPequenasEmpresasDocumento.Tests
 
         /// <summary>Um A1 malformado: a chave privada não é a da chave pública do certificado, e a assinatura não confere.</summary>
         public static X509Certificate2 ComChaveTrocada() => Criar(true);
+
+        /// <summary>Confere com este certificado cada assinatura do documento; devolve quantas são.</summary>
+        public static int Conferir(XmlDocument documento)
+        {
+            var assinaturas = documento.GetElementsByTagName("Signature", SignedXml.XmlDsigNamespaceUrl).Cast<XmlElement>().ToList();
+            foreach (var assinatura in assinaturas)
+            {
+                var signedXml = new SignedXml(documento);
+                signedXml.LoadXml(assinatura);
+                Xunit.Assert.True(signedXml.CheckSignature(Certificado, true), assinatura.ParentNode.Name);
+            }
+            return assinaturas.Count;
+        }
 
         private static X509Certificate2 Criar(bool chaveTrocada)
         {

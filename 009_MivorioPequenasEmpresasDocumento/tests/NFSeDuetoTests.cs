@@ -1,6 +1,5 @@
 using System;
 using System.Linq;
-using System.Security.Cryptography.Xml;
 using System.Xml;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Resources.Class;
@@ -72,14 +71,7 @@ namespace MivorioPequenasEmpresasDocumento.Tests
                 // O XML enviado traz o RPS e o lote assinados, e as duas assinaturas conferem.
                 var enviado = new XmlDocument { PreserveWhitespace = true };
                 enviado.LoadXml(retorno.Xml);
-                var assinaturas = enviado.GetElementsByTagName("Signature", SignedXml.XmlDsigNamespaceUrl).Cast<XmlElement>().ToList();
-                Assert.Equal(2, assinaturas.Count);
-                foreach (var assinatura in assinaturas)
-                {
-                    var signedXml = new SignedXml(enviado);
-                    signedXml.LoadXml(assinatura);
-                    Assert.True(signedXml.CheckSignature(CertificadoTeste.Certificado, true));
-                }
+                Assert.Equal(2, CertificadoTeste.Conferir(enviado));
             }
         }
 

@@ -3,9 +3,7 @@ using System.Collections.Generic;
 using System.Linq;
 using System.Net;
 using System.Reflection;
-using System.Security.Cryptography.Xml;
 using System.Threading;
-using System.Xml;
 using System.Xml.Linq;
 using LocalApi;
 using Mivorio.PequenasEmpresas.DocumentosEletronicos;
@@ -373,14 +371,7 @@ namespace MivorioPequenasEmpresasDocumento.Tests
                 var mensagem = XElement.Parse(servico.Pedidos.Single().Value).Elements().Last().Elements().Single();
                 var dados = mensagem.Descendants().SingleOrDefault(e => e.Name.LocalName == "nfseDadosMsg");
                 var pedido = XmlUtils.GetXmlDocument(dados?.Value ?? mensagem.ToString(SaveOptions.DisableFormatting));
-                var assinaturas = pedido.GetElementsByTagName("Signature", SignedXml.XmlDsigNamespaceUrl).Cast<XmlElement>().ToList();
-                Assert.NotEmpty(assinaturas);
-                foreach (var assinatura in assinaturas)
-                {
-                    var signedXml = new SignedXml(pedido);
-                    signedXml.LoadXml(assinatura);
-                    Assert.True(signedXml.CheckSignature(CertificadoTeste.Certificado, true), assinatura.ParentNode.Name);
-                }
+                Assert.NotEqual(0, CertificadoTeste.Conferir(pedido));
             }
         }
     }
