@@ -374,5 +374,51 @@ namespace MivorioPequenasEmpresasDocumento.Tests
                 Assert.NotEqual(0, CertificadoTeste.Conferir(pedido));
             }
         }
+
+        private const string Recusa = "<ListaMensagemRetorno><MensagemRetorno><Codigo>E79</Codigo><Mensagem>Nota já cancelada</Mensagem><Correcao>Consulte a nota</Correcao></MensagemRetorno>" +
+            "<MensagemRetorno><Codigo>E10</Codigo><Mensagem>RPS já informado</Mensagem><Correcao>Informe outro número</Correcao></MensagemRetorno></ListaMensagemRetorno>";
+
+        /// <summary>
+        /// O envio aceito volta sem mensagens, com a resposta (e o protocolo, que Imperatriz lê); a
+        /// recusa, com o código, a mensagem e a correção de cada mensagem da resposta.
+        /// </summary>
+        [Theory]
+        [InlineData(MunicipioNFSe.BlumenauSC, "http://simpliss.teste/", "GerarNfse", "<GerarNfseResposta><ListaNfse><CompNfse><Nfse><InfNfse Id=\"nfse1\"><Numero>1</Numero></InfNfse></Nfse></CompNfse></ListaNfse></GerarNfseResposta>", null,
+            "<GerarNfseResposta xmlns=\"http://www.abrasf.org.br/nfse.xsd\">" + Recusa + "</GerarNfseResposta>")]
+        [InlineData(MunicipioNFSe.Imperatriz, "http://stm.imperatriz.d2ti.com.br/", "executar", "<retorno><codigoStatus>100</codigoStatus><protocolo>PROT-1</protocolo></retorno>", "PROT-1",
+            "<retorno><codigoStatus>101</codigoStatus><erro><codigo>E79</codigo><descricao>Nota já cancelada</descricao><correcao>Consulte a nota</correcao></erro>" +
+            "<erro><codigo>E10</codigo><descricao>RPS já informado</descricao><correcao>Informe outro número</correcao></erro></retorno>")]
+        public void O_envio_aceito_volta_sem_mensagens_e_a_recusa_com_as_do_servico(MunicipioNFSe municipio, string endereco, string operacao, string aceito, string protocolo, string recusa)
+        {
+            using (new Servico(endereco, null, 0, new Dictionary<string, Queue<string>> { [operacao] = new Queue<string>(new[] { aceito, recusa }) }))
+            {
+                var nfse = new NFSE(municipio, CertificadoTeste.Certificado, Ambiente.Homologacao, new NFSEConfiguracao { EnderecoWsdl = endereco });
+
+                var retorno = nfse.Transmitir(NFSeSchemasTests.Nota());
+                Assert.Empty(retorno.Mensagens);
+                Assert.Contains(aceito, retorno.Xml);
+                Assert.Equal(protocolo, retorno.Protocolo);
+
+                Assert.Equal(new Dictionary<string, string> { ["E79"] = "Nota já cancelada" + Environment.NewLine + "Correção: Consulte a nota",
+                    ["E10"] = "RPS já informado" + Environment.NewLine + "Correção: Informe outro número" }, nfse.Transmitir(NFSeSchemasTests.Nota()).Mensagens);
+            }
+        }
+
+        /// <summary>Cada mensagem da recusa é lida no seu próprio elemento (Ginfes no cancelamento, IssNet no envio).</summary>
+        [Theory]
+        [InlineData(MunicipioNFSe.SistemaGinfes, "http://ginfes.teste/", "ServiceGinfesImplService", "CancelarNfse")]
+        [InlineData(MunicipioNFSe.CuiabaMT, "http://www.issnetonline.com.br/", "Servicos", "RecepcionarLoteRps")]
+        public void A_recusa_com_duas_mensagens_volta_com_as_duas(MunicipioNFSe municipio, string endereco, string nome, string operacao)
+        {
+            using (new Servico(endereco, nome, 1, new Dictionary<string, Queue<string>> { [operacao] = new Queue<string>(new[] { "<Resposta>" + Recusa + "</Resposta>" }) }))
+            {
+                var nfse = new NFSE(municipio, CertificadoTeste.Certificado, Ambiente.Homologacao, new NFSEConfiguracao { EnderecoWsdl = endereco });
+                var prestador = NFSeSchemasTests.Nota().Prestador;
+
+                var retorno = operacao == "CancelarNfse" ? nfse.Cancelar(new NFSECancelar { Prestador = prestador, Numero = "77" }) : nfse.Transmitir(NFSeSchemasTests.Nota());
+
+                Assert.Equal(new Dictionary<string, string> { ["E79"] = "Nota já cancelada\r\nCorreção: Consulte a nota", ["E10"] = "RPS já informado\r\nCorreção: Informe outro número" }, retorno.Mensagens);
+            }
+        }
     }
 }

@@ -5,6 +5,12 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos.NfseImperatriz_Recepcao
     [System.Web.Services.WebServiceBinding(Name = "RecepcaoNFSeService", Namespace = "http://tempuri.org/")]
     public partial class RecepcaoNFSeService : System.Web.Services.Protocols.SoapHttpClientProtocol
     {
+        /// <summary>O endereço do serviço de recepção, no servidor e na forma do cancelamento (NfseImperatriz.Cancelar).</summary>
+        public RecepcaoNFSeService()
+        {
+            Url = "http://stm.imperatriz.d2ti.com.br/wsnfselote/RecepcaoNFSePort?wsdl";
+        }
+
         [System.Web.Services.Protocols.SoapDocumentMethod("http://tempuri.org/executar", RequestNamespace = "http://tempuri.org/", ResponseNamespace = "http://tempuri.org/", Use = System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle = System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]
         public string executar(string p0, string p1)
         {

@@ -20,11 +20,12 @@ namespace Mivorio.PequenasEmpresas.Utils
     public static class XDocumentUtils
     {
         /// <summary>
-        /// XPath que acha o elemento pelo nome local em qualquer nível do documento, com ou sem
-        /// namespace (os dois parâmetros são aceitos pelos chamadores e dão o mesmo XPath).
+        /// XPath que acha o elemento pelo nome local, com ou sem namespace, no nó em que é avaliado ou
+        /// abaixo dele (num documento, em qualquer nível; os parâmetros são aceitos pelos chamadores e
+        /// dão o mesmo XPath).
         /// </summary>
         public static string ToXPathElement(this string elemento, bool nomeUnicoTag = true, bool useNamedSpaceFromXDocument = true, bool namespaceAttribute = false)
-            => "//*[local-name()='" + elemento + "']";
+            => "descendant-or-self::*[local-name()='" + elemento + "']";
 
         public static XDocument ToXDocument(this object xml)
         {

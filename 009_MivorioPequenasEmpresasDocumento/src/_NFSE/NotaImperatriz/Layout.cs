@@ -11,7 +11,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaImperatriz
     {
         public global::System.DateTime DataHora { get; set; }
         public bool Sucesso { get; set; }
-        public global::System.Collections.Generic.List<global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaImperatriz.MensagemRetorno> Mensagens { get; set; }
+        public global::System.Collections.Generic.List<global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaImperatriz.MensagemRetorno> Mensagens { get; set; } = new global::System.Collections.Generic.List<global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaImperatriz.MensagemRetorno>();
     }
     public partial class RetornoMensagens
     {
