@@ -420,5 +420,69 @@ namespace MivorioPequenasEmpresasDocumento.Tests
                 Assert.Equal(new Dictionary<string, string> { ["E79"] = "Nota já cancelada\r\nCorreção: Consulte a nota", ["E10"] = "RPS já informado\r\nCorreção: Informe outro número" }, retorno.Mensagens);
             }
         }
+
+        /// <summary>
+        /// O serviço do IPM nesta máquina (o endereço fixo é levado a ele): lê o upload (os campos login,
+        /// senha e cidade, o arquivo f1 e a autorização Basic CPF/CNPJ:senha) e responde ao arquivo: ao
+        /// envio, o número e o código de autenticidade da nota; ao cancelamento (situacao C) de uma nota
+        /// que emitiu, a nota cancelada; à pesquisa pelo código, a nota, a quem a emitiu.
+        /// </summary>
+        private sealed class ServicoIpm : LocalApiServer, IWebRequestCreate
+        {
+            private static ServicoIpm atual;
+            private readonly List<XElement> notas = new List<XElement>();
+
+            public ServicoIpm()
+            {
+                atual = this;
+                WebRequest.RegisterPrefix("https://sync.nfs-e.net/", this);
+            }
+
+            public WebRequest Create(Uri uri) => WebRequest.CreateHttp(atual.BaseUrl + uri.PathAndQuery.TrimStart('/'));
+
+            protected override LocalResponse Handle(LocalRequest pedido)
+            {
+                var campos = pedido.Partes().ToDictionary(p => p.Key, p => System.Text.Encoding.UTF8.GetString(p.Value.Value));
+                var arquivo = XElement.Parse(campos["f1"]);
+                var cpfcnpj = (string)arquivo.Element("prestador")?.Element("cpfcnpj");
+                var nota = notas.SingleOrDefault(n => cpfcnpj == null ? (string)n.Element("cod_verificador_autenticidade") == (string)arquivo.Element("pesquisa").Element("codigo_autenticidade")
+                    : (string)n.Element("cpfcnpj") == cpfcnpj && (string)n.Element("numero_nfse") == (string)arquivo.Element("nf").Element("numero"));
+                var codigo = "00001 - Sucesso";
+                if (campos["login"] == "" || pedido.Header("Authorization") != "Basic " + Convert.ToBase64String(System.Text.Encoding.UTF8.GetBytes((cpfcnpj ?? (string)nota?.Element("cpfcnpj")) + ":" + campos["senha"])))
+                    codigo = "00002 - Acesso negado";
+                else if (cpfcnpj != null && arquivo.Element("nf").Element("situacao") == null)
+                    notas.Add(nota = new XElement("nfse", new XElement("numero_nfse", notas.Count + 1), new XElement("situacao_descricao_nfse", "Emitida"),
+                        new XElement("cod_verificador_autenticidade", campos["cidade"] + (notas.Count + 1).ToString("D8")), new XElement("cpfcnpj", cpfcnpj)));
+                else if (nota == null)
+                    codigo = "00104 - NFS-e nao encontrada";
+                else if (cpfcnpj != null)
+                    nota.SetElementValue("situacao_descricao_nfse", "Cancelada");
+                return LocalResponse.Text(200, new XElement("retorno", new XElement("mensagem", new XElement("codigo", codigo)), codigo.StartsWith("00001") ? nota.Elements() : null).ToString(), "text/xml");
+            }
+        }
+
+        /// <summary>O IPM manda cada pedido por upload: o envio volta com o código de autenticidade da nota
+        /// como protocolo, o cancelamento da nota é confirmado e a consulta por esse protocolo, com o CPF/CNPJ
+        /// do prestador na autorização, volta com a nota.</summary>
+        [Fact]
+        public void O_IPM_envia_cancela_e_consulta_a_nota_por_upload()
+        {
+            using (new ServicoIpm())
+            {
+                var nfse = new NFSE(MunicipioNFSe.SistemaIpm, CertificadoTeste.Certificado, Ambiente.Homologacao, new NFSEConfiguracao());
+                var dados = NFSeSchemasTests.Nota();
+                dados.Prestador.CodigoMunicipio = 4215000;
+                dados.Prestador.CodigoSiafi = 8319;
+
+                var envio = nfse.Transmitir(dados);
+                var cancelamento = nfse.Cancelar(new NFSECancelar { Prestador = dados.Prestador, Numero = "1", MotivoCancelamento = "Erro", Usuario = dados.Usuario, Senha = dados.Senha });
+                var consulta = nfse.Consultar(new NFSEConsultar { Prestador = dados.Prestador, Protocolo = envio.Protocolo, Usuario = dados.Usuario, Senha = dados.Senha });
+
+                Assert.Equal("831900000001", envio.Protocolo);
+                Assert.All(new[] { envio, cancelamento, consulta }, r => Assert.Empty(r.Mensagens));
+                Assert.Contains("<situacao_descricao_nfse>Cancelada</situacao_descricao_nfse>", cancelamento.Xml);
+                Assert.Contains("<cod_verificador_autenticidade>831900000001</cod_verificador_autenticidade>", consulta.Xml);
+            }
+        }
     }
 }

@@ -248,6 +248,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IPM
            NFSETransmitir.Usuario = dados.Usuario;
            NFSETransmitir.Senha = dados.Senha;
            NFSETransmitir.Prestador.CodigoSiafi = dados.Prestador.CodigoSiafi;
+           NFSETransmitir.Prestador.CPFCNPJ = dados.Prestador.CPFCNPJ;
             // Parameter order must match IPMWebService.ExecuteMethod: login, password, city,
             // CPF/CNPJ, XML.
             return new object[] { NFSETransmitir.Usuario, NFSETransmitir.Senha, NFSETransmitir.Prestador.CodigoSiafi.ToString(), NFSETransmitir.Prestador.CPFCNPJ.ToString(), GetConsultarLoteRpsEnvio() };

@@ -70,20 +70,34 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IPM.Resources.Cla
         public string ddd_fax { get; set; }
         public string fone_fax { get; set; }
     }
-    /// <summary>Cliente SOAP do serviço (proxy), com os métodos que o código chama; o endereço vem de Url.</summary>
-    [System.Web.Services.WebServiceBinding(Name = "NfseUploadArquivo", Namespace = "http://tempuri.org/")]
-    public partial class NfseUploadArquivo : System.Web.Services.Protocols.SoapHttpClientProtocol
+    /// <summary>Envia o arquivo FileToUpload a Url por upload (multipart/form-data), com os campos de Nvc e os valores de Header no cabeçalho; dá o texto da resposta.</summary>
+    public partial class NfseUploadArquivo
     {
+        public string Url { get; set; }
         public string FileToUpload { get; set; }
         public string FileParameter { get; set; }
         public string ContentType { get; set; }
         public global::System.Collections.Specialized.NameValueCollection Nvc { get; set; }
         public global::System.Collections.Specialized.NameValueCollection Header { get; set; }
-        [System.Web.Services.Protocols.SoapDocumentMethod("http://tempuri.org/HttpUploadFile", RequestNamespace = "http://tempuri.org/", ResponseNamespace = "http://tempuri.org/", Use = System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle = System.Web.Services.Protocols.SoapParameterStyle.Wrapped)]
         public object HttpUploadFile()
         {
-            var results = Invoke("HttpUploadFile", new object[] {  });
-            return (object)results[0];
+            var limite = "----" + global::System.DateTime.Now.Ticks.ToString("x");
+            var pedido = global::System.Net.WebRequest.Create(Url);
+            pedido.Method = "POST";
+            pedido.ContentType = "multipart/form-data; boundary=" + limite;
+            foreach (string nome in Header)
+                pedido.Headers[nome] = Header[nome];
+            var campos = new global::System.Text.StringBuilder();
+            foreach (string nome in Nvc)
+                campos.Append("--" + limite + "\r\nContent-Disposition: form-data; name=\"" + nome + "\"\r\n\r\n" + Nvc[nome] + "\r\n");
+            campos.Append("--" + limite + "\r\nContent-Disposition: form-data; name=\"" + FileParameter + "\"; filename=\"" + global::System.IO.Path.GetFileName(FileToUpload) + "\"\r\nContent-Type: " + ContentType + "\r\n\r\n");
+            using (var corpo = pedido.GetRequestStream())
+            {
+                foreach (var parte in new[] { global::System.Text.Encoding.UTF8.GetBytes(campos.ToString()), global::System.IO.File.ReadAllBytes(FileToUpload), global::System.Text.Encoding.ASCII.GetBytes("\r\n--" + limite + "--\r\n") })
+                    corpo.Write(parte, 0, parte.Length);
+            }
+            using (var resposta = new global::System.IO.StreamReader(pedido.GetResponse().GetResponseStream()))
+                return resposta.ReadToEnd();
         }
     }
 }
