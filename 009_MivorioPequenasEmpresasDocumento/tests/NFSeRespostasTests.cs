@@ -270,7 +270,7 @@ namespace MivorioPequenasEmpresasDocumento.Tests
                 WebRequest.RegisterPrefix(endereco, this);
             }
 
-            /// <summary>Os parâmetros e a resposta são texto ou, com xml, um nó XML (XmlNode).</summary>
+            /// <summary>Os parâmetros são um valor qualquer (texto, número) e a resposta é texto ou, com xml, os dois são um nó XML (XmlNode).</summary>
             private string Tipo => xml ? "><s:complexType mixed=\"true\"><s:sequence><s:any/></s:sequence></s:complexType></s:element>" : " type=\"s:string\"/>";
 
             public WebRequest Create(Uri uri) => WebRequest.CreateHttp(atual.BaseUrl + uri.PathAndQuery.TrimStart('/'));
@@ -282,7 +282,7 @@ namespace MivorioPequenasEmpresasDocumento.Tests
                     return LocalResponse.Text(200, "<definitions xmlns=\"http://schemas.xmlsoap.org/wsdl/\" xmlns:soap=\"http://schemas.xmlsoap.org/wsdl/soap/\" " +
                         "xmlns:s=\"http://www.w3.org/2001/XMLSchema\" xmlns:tns=\"urn:t\" targetNamespace=\"urn:t\"><types><s:schema elementFormDefault=\"qualified\" targetNamespace=\"urn:t\">" +
                         string.Concat(operacoes.Select(o => "<s:element name=\"" + o + "\"><s:complexType><s:sequence>" +
-                            string.Concat(Enumerable.Range(0, parametros).Select(i => "<s:element name=\"p" + i + "\"" + Tipo)) + "</s:sequence></s:complexType></s:element>" +
+                            string.Concat(Enumerable.Range(0, parametros).Select(i => "<s:element name=\"p" + i + "\"" + (xml ? Tipo : " type=\"s:anyType\"/>"))) + "</s:sequence></s:complexType></s:element>" +
                             "<s:element name=\"" + o + "Response\"><s:complexType><s:sequence><s:element name=\"r\"" + Tipo + "</s:sequence></s:complexType></s:element>")) +
                         "</s:schema></types>" +
                         string.Concat(operacoes.Select(o => "<message name=\"" + o + "In\"><part name=\"parameters\" element=\"tns:" + o + "\"/></message>" +
@@ -350,7 +350,7 @@ namespace MivorioPequenasEmpresasDocumento.Tests
         /// <summary>
         /// O elemento assinado sozinho (a assinatura que aponta o seu Id) tem o nome e o namespace que tem
         /// no pedido: cada assinatura confere no pedido como o serviço o recebe (a mensagem do corpo SOAP,
-        /// ou o texto nfseDadosMsg).
+        /// o lote que ela leva, ou o texto nfseDadosMsg); o envio de Curitiba, sem protocolo na resposta, termina em exceção.
         /// </summary>
         [Theory]
         [InlineData(MunicipioNFSe.SistemaSimpliss, "https://wsblumenau.simplissweb.com.br/", "GerarNfse")]
@@ -358,19 +358,21 @@ namespace MivorioPequenasEmpresasDocumento.Tests
         [InlineData(MunicipioNFSe.BlumenauSC, "http://simpliss.teste/", "GerarNfse")]
         [InlineData(MunicipioNFSe.BlumenauSC, "http://simpliss.teste/", "CancelarNfse")]
         [InlineData(MunicipioNFSe.FozDoIguacu, "http://homologa.nfse.pmfi.pr.gov.br/", "CancelamentoNFSE")]
+        [InlineData(MunicipioNFSe.CuritibaPR, "http://pilotoisscuritiba.curitiba.pr.gov.br/", "RecepcionarLoteRps")]
         public void As_assinaturas_conferem_no_pedido_recebido(MunicipioNFSe municipio, string endereco, string operacao)
         {
             using (var servico = new Servico(endereco, "NFSEWS", 1, new Dictionary<string, Queue<string>> { [operacao] = new Queue<string>(new[] { "" }) }, municipio == MunicipioNFSe.FozDoIguacu))
             {
                 var nfse = new NFSE(municipio, CertificadoTeste.Certificado, Ambiente.Homologacao, new NFSEConfiguracao { EnderecoWsdl = endereco });
-                if (operacao == "GerarNfse")
-                    nfse.Transmitir(NFSeSchemasTests.Nota());
+                if (operacao == "GerarNfse" || operacao == "RecepcionarLoteRps")
+                    Record.Exception(() => nfse.Transmitir(NFSeSchemasTests.Nota()));
                 else
                     nfse.Cancelar(new NFSECancelar { Prestador = NFSeSchemasTests.Nota().Prestador, Numero = "77" });
 
                 var mensagem = XElement.Parse(servico.Pedidos.Single().Value).Elements().Last().Elements().Single();
                 var dados = mensagem.Descendants().SingleOrDefault(e => e.Name.LocalName == "nfseDadosMsg");
-                var pedido = XmlUtils.GetXmlDocument(dados?.Value ?? mensagem.ToString(SaveOptions.DisableFormatting));
+                var lote = mensagem.Descendants().SingleOrDefault(e => e.Name.LocalName == "EnviarLoteRpsEnvio") ?? mensagem;
+                var pedido = XmlUtils.GetXmlDocument(dados?.Value ?? lote.ToString(SaveOptions.DisableFormatting));
                 Assert.NotEqual(0, CertificadoTeste.Conferir(pedido));
             }
         }
@@ -418,6 +420,73 @@ namespace MivorioPequenasEmpresasDocumento.Tests
                 var retorno = operacao == "CancelarNfse" ? nfse.Cancelar(new NFSECancelar { Prestador = prestador, Numero = "77" }) : nfse.Transmitir(NFSeSchemasTests.Nota());
 
                 Assert.Equal(new Dictionary<string, string> { ["E79"] = "Nota já cancelada\r\nCorreção: Consulte a nota", ["E10"] = "RPS já informado\r\nCorreção: Informe outro número" }, retorno.Mensagens);
+            }
+        }
+
+        /// <summary>
+        /// São Paulo lê a resposta do envio: o lote aceito dá o protocolo com que o envio seguinte consulta
+        /// o lote e recebe a nota; a recusa volta em Xml. Os pedidos vão no namespace da prefeitura, com os
+        /// filhos sem namespace, o CNPJ do prestador em CNPJ e o CPF do tomador em CPF.
+        /// </summary>
+        [Fact]
+        public void Sao_Paulo_le_a_resposta_do_envio_e_consulta_o_lote_aceito()
+        {
+            XNamespace sp = "http://www.prefeitura.sp.gov.br/nfe";
+            Func<string, string> envio = cabecalho => "<RetornoEnvioLoteRPS xmlns=\"" + sp + "\"><Cabecalho xmlns=\"\" Versao=\"1\">" + cabecalho + "</Cabecalho></RetornoEnvioLoteRPS>";
+            var aceito = envio("<Sucesso>true</Sucesso><InformacoesLote><NumeroLote>7001</NumeroLote></InformacoesLote>");
+            var recusado = envio("<Sucesso>false</Sucesso>").Replace("</RetornoEnvioLoteRPS>", "<Erro xmlns=\"\"><Codigo>1203</Codigo><Descricao>RPS já enviado</Descricao></Erro></RetornoEnvioLoteRPS>");
+            var nota = "<RetornoConsulta xmlns=\"" + sp + "\"><Cabecalho xmlns=\"\" Versao=\"1\"><Sucesso>true</Sucesso></Cabecalho><NFe xmlns=\"\"><ChaveNFe><NumeroNFe>1</NumeroNFe></ChaveNFe></NFe></RetornoConsulta>";
+            var respostas = new Dictionary<string, Queue<string>> { ["TesteEnvioLoteRPS"] = new Queue<string>(new[] { aceito, recusado }), ["ConsultaLote"] = new Queue<string>(new[] { nota }) };
+
+            using (var servico = new Servico("https://nfe.prefeitura.sp.gov.br/", "LoteNFe", 2, respostas))
+            {
+                var nfse = new NFSE(MunicipioNFSe.SaoPauloSP, CertificadoTeste.Certificado, Ambiente.Homologacao, new NFSEConfiguracao());
+                var dados = NFSeSchemasTests.Nota();
+
+                dados.Protocolo = nfse.Transmitir(dados).Protocolo;
+                Assert.Equal("7001", dados.Protocolo);
+                Assert.Equal(nota, nfse.Transmitir(dados).Xml);
+                Assert.Equal(recusado, nfse.Transmitir(NFSeSchemasTests.Nota()).Xml);
+
+                var pedidos = servico.Pedidos.Select(p => XElement.Parse(XElement.Parse(p.Value).Descendants().Single(e => e.Name.LocalName == "p1").Value)).ToList();
+                Assert.Equal(new[] { sp + "PedidoEnvioLoteRPS", sp + "PedidoConsultaLote", sp + "PedidoEnvioLoteRPS" }, pedidos.Select(p => p.Name));
+                Assert.Equal("7001", (string)pedidos[1].Element("Cabecalho").Element("NumeroLote"));
+                Assert.Equal("11222333000181", (string)pedidos[0].Element("Cabecalho").Element("CPFCNPJRemetente").Element("CNPJ"));
+                Assert.Equal("12345678909", (string)pedidos[0].Element("RPS").Element("CPFCNPJTomador").Element("CPF"));
+            }
+        }
+
+        /// <summary>
+        /// Ginfes: o lote e as consultas da situação e do lote que o envio faz vão cada um no namespace
+        /// do seu schema (os tipos no dos tipos), valem nos schemas e levam assinaturas que conferem.
+        /// </summary>
+        [Fact]
+        public void Os_pedidos_do_Ginfes_vao_no_namespace_do_seu_schema()
+        {
+            var respostas = new Dictionary<string, Queue<string>>
+            {
+                ["RecepcionarLoteRpsV3"] = new Queue<string>(new[] { "<EnviarLoteRpsResposta><Protocolo>PROT-77</Protocolo></EnviarLoteRpsResposta>" }),
+                ["ConsultarSituacaoLoteRpsV3"] = new Queue<string>(new[] { "<ConsultarSituacaoLoteRpsResposta><Situacao>4</Situacao></ConsultarSituacaoLoteRpsResposta>" }),
+                ["ConsultarLoteRpsV3"] = new Queue<string>(new[] { "<ConsultarLoteRpsResposta><ListaNfse /></ConsultarLoteRpsResposta>" })
+            };
+            var schemas = new System.Xml.Schema.XmlSchemaSet { XmlResolver = null };
+            foreach (var nome in new[] { "Ginfes_tipos_v03", "Ginfes_servico_enviar_lote_rps_envio_v03", "Ginfes_servico_consultar_lote_rps_envio_v03", "Ginfes_servico_consultar_situacao_lote_rps_envio_v03", "Ginfes_xmldsig_core_schema20020212_v03" })
+                schemas.Add(null, System.Xml.XmlReader.Create(new System.IO.StringReader(NFSeSchemasTests.Schema(nome)), new System.Xml.XmlReaderSettings { DtdProcessing = System.Xml.DtdProcessing.Ignore }));
+
+            using (var servico = new Servico("http://ginfes.teste/", "ServiceGinfesImplService", 2, respostas))
+            {
+                new NFSE(MunicipioNFSe.SistemaGinfes, CertificadoTeste.Certificado, Ambiente.Homologacao, new NFSEConfiguracao { EnderecoWsdl = "http://ginfes.teste/" }).Transmitir(NFSeSchemasTests.Nota());
+
+                var pedidos = servico.Pedidos.Select(p => XmlUtils.GetXmlDocument(XElement.Parse(p.Value).Descendants().Single(e => e.Name.LocalName == "p1").Value)).ToList();
+                Assert.Equal(new[] { "enviar_lote_rps_envio", "consultar_situacao_lote_rps_envio", "consultar_lote_rps_envio" }.Select(n => "http://www.ginfes.com.br/servico_" + n + "_v03.xsd"),
+                    pedidos.Select(p => p.DocumentElement.NamespaceURI));
+                Assert.All(pedidos, pedido =>
+                {
+                    Assert.NotEqual(0, CertificadoTeste.Conferir(pedido));
+                    pedido.Schemas = schemas;
+                    pedido.Validate(null);
+                    Assert.Equal(System.Xml.Schema.XmlSchemaValidity.Valid, pedido.DocumentElement.SchemaInfo.Validity);
+                });
             }
         }
 

@@ -91,7 +91,7 @@ namespace MivorioPequenasEmpresasDocumento.Tests
         /// <summary>The XML the provider built (its protected Xml).</summary>
         internal static string Xml(NotaEletronicaServico provedor) => (string)typeof(NotaEletronicaServico).GetProperty("Xml", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(provedor);
 
-        private static string Schema(string nome) => (string)typeof(Resources).GetProperty(nome, BindingFlags.NonPublic | BindingFlags.Static).GetValue(null);
+        internal static string Schema(string nome) => (string)typeof(Resources).GetProperty(nome, BindingFlags.NonPublic | BindingFlags.Static).GetValue(null);
 
         [Theory]
         [InlineData("NotaAgili", "Agili_nfse")]

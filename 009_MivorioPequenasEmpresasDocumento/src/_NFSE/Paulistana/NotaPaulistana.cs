@@ -237,8 +237,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Paulistana
                 {
                     Item = dados.Prestador.CPFCNPJ,
                     ItemElementName = dados.Prestador.CPFCNPJ.Length > 11
-                                          ? ItemChoiceType.CPF
-                                          : ItemChoiceType.CNPJ,
+                                          ? ItemChoiceType.CNPJ
+                                          : ItemChoiceType.CPF,
                 },
                 transacao = true,
                 Versao = this.schemaVersion
@@ -273,8 +273,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Paulistana
             {
                 Item = cpfCnpj,
                 ItemElementName = cpfCnpj.Length > 11
-                                                      ? ItemChoiceType.CPF
-                                                      : ItemChoiceType.CNPJ
+                                                      ? ItemChoiceType.CNPJ
+                                                      : ItemChoiceType.CPF
             };
         }
 
@@ -353,8 +353,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Paulistana
             {
                 Item = NFSETransmitir.Tomador.CPFCNPJ,
                 ItemElementName = NFSETransmitir.Tomador.CPFCNPJ.Length > 11
-                                                      ? ItemChoiceType.CPF
-                                                      : ItemChoiceType.CNPJ
+                                                      ? ItemChoiceType.CNPJ
+                                                      : ItemChoiceType.CPF
             };
         }
 

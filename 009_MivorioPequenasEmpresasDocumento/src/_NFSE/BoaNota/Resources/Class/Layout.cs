@@ -1,20 +1,24 @@
 // Layout classes and enums that the code of this namespace uses, with the members it uses.
 namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.BoaNota.Resources.Class
 {
+    [System.Xml.Serialization.XmlRoot(Namespace = "http://www.e-governeapps2.com.br/")]
     public partial class CancelarNfseEnvio
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.BoaNota.Resources.Class.tcPedidoCancelamento Pedido { get; set; }
     }
+    [System.Xml.Serialization.XmlRoot(Namespace = "http://www.e-governeapps2.com.br/")]
     public partial class ConsultarLoteRpsEnvio
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.BoaNota.Resources.Class.tcIdentificacaoPrestador Prestador { get; set; }
         public string Protocolo { get; set; }
     }
+    [System.Xml.Serialization.XmlRoot(Namespace = "http://www.e-governeapps2.com.br/")]
     public partial class ConsultarSituacaoLoteRpsEnvio
     {
         public string Protocolo { get; set; }
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.BoaNota.Resources.Class.tcIdentificacaoPrestador Prestador { get; set; }
     }
+    [System.Xml.Serialization.XmlRoot(Namespace = "http://www.e-governeapps2.com.br/")]
     public partial class EnviarLoteRpsEnvio
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.BoaNota.Resources.Class.tcLoteRps LoteRps { get; set; }
@@ -136,6 +140,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.BoaNota.Resources
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.BoaNota.Resources.Class.tcInfPedidoCancelamento InfPedidoCancelamento { get; set; }
     }
+    [System.Xml.Serialization.XmlRoot(Namespace = "http://www.e-governeapps2.com.br/")]
     public partial class tcRps
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.BoaNota.Resources.Class.tcInfRps InfRps { get; set; }

@@ -10,8 +10,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Ginfes.Resources.
         [System.Xml.Serialization.XmlAnyElement("Signature", Namespace = "http://www.w3.org/2000/09/xmldsig#")]
         public global::System.Xml.XmlElement Signature { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.ginfes.com.br/cabecalho_v03.xsd")]
-    [System.Xml.Serialization.XmlRoot(Namespace = "http://www.ginfes.com.br/cabecalho_v03.xsd", IsNullable = false)]
+    [System.Xml.Serialization.XmlType(Namespace = "http://www.ginfes.com.br/servico_consultar_lote_rps_envio_v03.xsd")]
+    [System.Xml.Serialization.XmlRoot(Namespace = "http://www.ginfes.com.br/servico_consultar_lote_rps_envio_v03.xsd", IsNullable = false)]
     public partial class ConsultarLoteRpsEnvio
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Ginfes.Resources.Class.tcIdentificacaoPrestador1 Prestador { get; set; }
@@ -21,8 +21,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Ginfes.Resources.
         [System.Xml.Serialization.XmlAttribute]
         public string Id { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.ginfes.com.br/cabecalho_v03.xsd")]
-    [System.Xml.Serialization.XmlRoot(Namespace = "http://www.ginfes.com.br/cabecalho_v03.xsd", IsNullable = false)]
+    [System.Xml.Serialization.XmlType(Namespace = "http://www.ginfes.com.br/servico_consultar_situacao_lote_rps_envio_v03.xsd")]
+    [System.Xml.Serialization.XmlRoot(Namespace = "http://www.ginfes.com.br/servico_consultar_situacao_lote_rps_envio_v03.xsd", IsNullable = false)]
     public partial class ConsultarSituacaoLoteRpsEnvio
     {
         [System.Xml.Serialization.XmlAttribute]
@@ -32,8 +32,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Ginfes.Resources.
         [System.Xml.Serialization.XmlAnyElement("Signature", Namespace = "http://www.w3.org/2000/09/xmldsig#")]
         public global::System.Xml.XmlElement Signature { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.ginfes.com.br/cabecalho_v03.xsd")]
-    [System.Xml.Serialization.XmlRoot(Namespace = "http://www.ginfes.com.br/cabecalho_v03.xsd", IsNullable = false)]
+    [System.Xml.Serialization.XmlType(Namespace = "http://www.ginfes.com.br/servico_enviar_lote_rps_envio_v03.xsd")]
+    [System.Xml.Serialization.XmlRoot(Namespace = "http://www.ginfes.com.br/servico_enviar_lote_rps_envio_v03.xsd", IsNullable = false)]
     public partial class EnviarLoteRpsEnvio
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Ginfes.Resources.Class.tcLoteRps LoteRps { get; set; }
@@ -45,19 +45,19 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Ginfes.Resources.
     public partial class EnviarLoteRpsEnvioLoteRps
     {
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.ginfes.com.br/cabecalho_v03.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://www.ginfes.com.br/tipos_v03.xsd")]
     public enum ItemChoiceType
     {
         CNPJ,
         CPF,
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.ginfes.com.br/cabecalho_v03.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://www.ginfes.com.br/tipos_v03.xsd")]
     public partial class tcContato
     {
         public string Telefone { get; set; }
         public string Email { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.ginfes.com.br/cabecalho_v03.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://www.ginfes.com.br/tipos_v03.xsd")]
     public partial class tcCpfCnpj
     {
         [System.Xml.Serialization.XmlElement("CNPJ", typeof(string))]
@@ -67,7 +67,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Ginfes.Resources.
         [System.Xml.Serialization.XmlIgnore]
         public Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Ginfes.Resources.Class.ItemChoiceType ItemElementName { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.ginfes.com.br/cabecalho_v03.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://www.ginfes.com.br/tipos_v03.xsd")]
     public partial class tcDadosServico
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Ginfes.Resources.Class.tcValores Valores { get; set; }
@@ -77,7 +77,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Ginfes.Resources.
         public string Discriminacao { get; set; }
         public int CodigoMunicipio { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.ginfes.com.br/cabecalho_v03.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://www.ginfes.com.br/tipos_v03.xsd")]
     public partial class tcDadosTomador
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Ginfes.Resources.Class.tcIdentificacaoTomador IdentificacaoTomador { get; set; }
@@ -85,7 +85,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Ginfes.Resources.
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Ginfes.Resources.Class.tcEndereco Endereco { get; set; }
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Ginfes.Resources.Class.tcContato Contato { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.ginfes.com.br/cabecalho_v03.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://www.ginfes.com.br/tipos_v03.xsd")]
     public partial class tcEndereco
     {
         public string Endereco { get; set; }
@@ -101,25 +101,25 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Ginfes.Resources.
         public string Cnpj { get; set; }
         public string InscricaoMunicipal { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.ginfes.com.br/cabecalho_v03.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://www.ginfes.com.br/tipos_v03.xsd")]
     public partial class tcIdentificacaoPrestador1
     {
         public string Cnpj { get; set; }
         public string InscricaoMunicipal { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.ginfes.com.br/cabecalho_v03.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://www.ginfes.com.br/tipos_v03.xsd")]
     public partial class tcIdentificacaoRps
     {
         public string Numero { get; set; }
         public string Serie { get; set; }
         public int Tipo { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.ginfes.com.br/cabecalho_v03.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://www.ginfes.com.br/tipos_v03.xsd")]
     public partial class tcIdentificacaoTomador
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Ginfes.Resources.Class.tcCpfCnpj CpfCnpj { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.ginfes.com.br/cabecalho_v03.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://www.ginfes.com.br/tipos_v03.xsd")]
     public partial class tcInfRps
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Ginfes.Resources.Class.tcIdentificacaoRps IdentificacaoRps { get; set; }
@@ -135,7 +135,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Ginfes.Resources.
         [System.Xml.Serialization.XmlAttribute]
         public string Id { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.ginfes.com.br/cabecalho_v03.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://www.ginfes.com.br/tipos_v03.xsd")]
     public partial class tcLoteRps
     {
         public string NumeroLote { get; set; }
@@ -147,14 +147,14 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Ginfes.Resources.
         [System.Xml.Serialization.XmlAttribute]
         public string Id { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.ginfes.com.br/cabecalho_v03.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://www.ginfes.com.br/tipos_v03.xsd")]
     public partial class tcRps
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Ginfes.Resources.Class.tcInfRps InfRps { get; set; }
         [System.Xml.Serialization.XmlAnyElement("Signature", Namespace = "http://www.w3.org/2000/09/xmldsig#")]
         public global::System.Xml.XmlElement Signature { get; set; }
     }
-    [System.Xml.Serialization.XmlType(Namespace = "http://www.ginfes.com.br/cabecalho_v03.xsd")]
+    [System.Xml.Serialization.XmlType(Namespace = "http://www.ginfes.com.br/tipos_v03.xsd")]
     public partial class tcValores
     {
         public decimal ValorServicos { get; set; }

@@ -6,6 +6,9 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Paulistana.Resour
         CNPJ,
         CPF,
     }
+    /// <summary>Mensagem no namespace da prefeitura, com os elementos filhos sem namespace (não qualificados).</summary>
+    [System.Xml.Serialization.XmlRoot(Namespace = "http://www.prefeitura.sp.gov.br/nfe")]
+    [System.Xml.Serialization.XmlType(Namespace = "")]
     public partial class PedidoCancelamentoNFe
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Paulistana.Resources.Class.PedidoCancelamentoNFeCabecalho Cabecalho { get; set; }
@@ -24,6 +27,9 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Paulistana.Resour
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Paulistana.Resources.Class.tpChaveNFe ChaveNFe { get; set; }
         public byte[] AssinaturaCancelamento { get; set; }
     }
+    /// <summary>Mensagem no namespace da prefeitura, com os elementos filhos sem namespace (não qualificados).</summary>
+    [System.Xml.Serialization.XmlRoot(Namespace = "http://www.prefeitura.sp.gov.br/nfe")]
+    [System.Xml.Serialization.XmlType(Namespace = "")]
     public partial class PedidoConsultaLote
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Paulistana.Resources.Class.PedidoConsultaLoteCabecalho Cabecalho { get; set; }
@@ -35,6 +41,9 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Paulistana.Resour
         [System.Xml.Serialization.XmlAttribute]
         public int Versao { get; set; }
     }
+    /// <summary>Mensagem no namespace da prefeitura, com os elementos filhos sem namespace (não qualificados).</summary>
+    [System.Xml.Serialization.XmlRoot(Namespace = "http://www.prefeitura.sp.gov.br/nfe")]
+    [System.Xml.Serialization.XmlType(Namespace = "")]
     public partial class PedidoEnvioLoteRPS
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Paulistana.Resources.Class.PedidoEnvioLoteRPSCabecalho Cabecalho { get; set; }
@@ -53,6 +62,9 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Paulistana.Resour
         [System.Xml.Serialization.XmlAttribute]
         public int Versao { get; set; }
     }
+    /// <summary>Mensagem no namespace da prefeitura, com os elementos filhos sem namespace (não qualificados).</summary>
+    [System.Xml.Serialization.XmlRoot(Namespace = "http://www.prefeitura.sp.gov.br/nfe")]
+    [System.Xml.Serialization.XmlType(Namespace = "")]
     public partial class RetornoEnvioLoteRPS
     {
         public Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Paulistana.Resources.Class.RetornoEnvioLoteRPSCabecalho Cabecalho { get; set; }
