@@ -247,13 +247,28 @@ namespace MivorioPequenasEmpresasDocumento.Tests
         }
 
         /// <summary>
-        /// O serviço SOAP (document/literal) do provedor nesta máquina: o endereço fixo do provedor é
-        /// levado a ele (WebRequest.RegisterPrefix). Cada operação, de tantos parâmetros texto quantos
-        /// dados (ou na forma http://tempuri.org/ dos proxies), guarda o pedido e devolve as suas respostas pela ordem, a última daí em diante.
+        /// Serviço do provedor nesta máquina: o endereço fixo do provedor é levado a ele
+        /// (WebRequest.RegisterPrefix), ao último criado, pois um prefixo só se registra uma vez.
         /// </summary>
-        private sealed class Servico : LocalApiServer, IWebRequestCreate
+        private abstract class ServicoNoEndereco : LocalApiServer, IWebRequestCreate
         {
-            private static Servico atual;
+            private static ServicoNoEndereco atual;
+
+            protected ServicoNoEndereco(string endereco)
+            {
+                atual = this;
+                WebRequest.RegisterPrefix(endereco, this);
+            }
+
+            public WebRequest Create(Uri uri) => WebRequest.CreateHttp(atual.BaseUrl + uri.PathAndQuery.TrimStart('/'));
+        }
+
+        /// <summary>
+        /// O serviço SOAP (document/literal) do provedor nesta máquina. Cada operação, de tantos parâmetros
+        /// quantos dados (ou na forma http://tempuri.org/ dos proxies), guarda o pedido e devolve as suas respostas pela ordem, a última daí em diante.
+        /// </summary>
+        private sealed class Servico : ServicoNoEndereco
+        {
             private readonly string nome;
             private readonly int parametros;
             private readonly bool xml;
@@ -261,19 +276,16 @@ namespace MivorioPequenasEmpresasDocumento.Tests
             public readonly List<KeyValuePair<string, string>> Pedidos = new List<KeyValuePair<string, string>>();
 
             public Servico(string endereco, string nome, int parametros, Dictionary<string, Queue<string>> respostas, bool xml = false)
+                : base(endereco)
             {
                 this.nome = nome;
                 this.parametros = parametros;
                 this.xml = xml;
                 this.respostas = respostas;
-                atual = this;
-                WebRequest.RegisterPrefix(endereco, this);
             }
 
             /// <summary>Os parâmetros são um valor qualquer (texto, número) e a resposta é texto ou, com xml, os dois são um nó XML (XmlNode).</summary>
             private string Tipo => xml ? "><s:complexType mixed=\"true\"><s:sequence><s:any/></s:sequence></s:complexType></s:element>" : " type=\"s:string\"/>";
-
-            public WebRequest Create(Uri uri) => WebRequest.CreateHttp(atual.BaseUrl + uri.PathAndQuery.TrimStart('/'));
 
             protected override LocalResponse Handle(LocalRequest pedido)
             {
@@ -350,7 +362,8 @@ namespace MivorioPequenasEmpresasDocumento.Tests
         /// <summary>
         /// O elemento assinado sozinho (a assinatura que aponta o seu Id) tem o nome e o namespace que tem
         /// no pedido: cada assinatura confere no pedido como o serviço o recebe (a mensagem do corpo SOAP,
-        /// o lote que ela leva, ou o texto nfseDadosMsg); o envio de Curitiba, sem protocolo na resposta, termina em exceção.
+        /// o lote que ela leva, ou o texto nfseDadosMsg); o envio de Curitiba, sem protocolo na resposta, termina em exceção
+        /// (o nó Protocolo é obrigatório).
         /// </summary>
         [Theory]
         [InlineData(MunicipioNFSe.SistemaSimpliss, "https://wsblumenau.simplissweb.com.br/", "GerarNfse")]
@@ -364,8 +377,10 @@ namespace MivorioPequenasEmpresasDocumento.Tests
             using (var servico = new Servico(endereco, "NFSEWS", 1, new Dictionary<string, Queue<string>> { [operacao] = new Queue<string>(new[] { "" }) }, municipio == MunicipioNFSe.FozDoIguacu))
             {
                 var nfse = new NFSE(municipio, CertificadoTeste.Certificado, Ambiente.Homologacao, new NFSEConfiguracao { EnderecoWsdl = endereco });
-                if (operacao == "GerarNfse" || operacao == "RecepcionarLoteRps")
-                    Record.Exception(() => nfse.Transmitir(NFSeSchemasTests.Nota()));
+                if (operacao == "GerarNfse")
+                    nfse.Transmitir(NFSeSchemasTests.Nota());
+                else if (operacao == "RecepcionarLoteRps")
+                    Assert.Throws<InvalidOperationException>(() => nfse.Transmitir(NFSeSchemasTests.Nota()));
                 else
                     nfse.Cancelar(new NFSECancelar { Prestador = NFSeSchemasTests.Nota().Prestador, Numero = "77" });
 
@@ -491,23 +506,19 @@ namespace MivorioPequenasEmpresasDocumento.Tests
         }
 
         /// <summary>
-        /// O serviço do IPM nesta máquina (o endereço fixo é levado a ele): lê o upload (os campos login,
+        /// O serviço do IPM nesta máquina: lê o upload (os campos login,
         /// senha e cidade, o arquivo f1 e a autorização Basic CPF/CNPJ:senha) e responde ao arquivo: ao
         /// envio, o número e o código de autenticidade da nota; ao cancelamento (situacao C) de uma nota
         /// que emitiu, a nota cancelada; à pesquisa pelo código, a nota, a quem a emitiu.
         /// </summary>
-        private sealed class ServicoIpm : LocalApiServer, IWebRequestCreate
+        private sealed class ServicoIpm : ServicoNoEndereco
         {
-            private static ServicoIpm atual;
             private readonly List<XElement> notas = new List<XElement>();
 
             public ServicoIpm()
+                : base("https://sync.nfs-e.net/")
             {
-                atual = this;
-                WebRequest.RegisterPrefix("https://sync.nfs-e.net/", this);
             }
-
-            public WebRequest Create(Uri uri) => WebRequest.CreateHttp(atual.BaseUrl + uri.PathAndQuery.TrimStart('/'));
 
             protected override LocalResponse Handle(LocalRequest pedido)
             {
