@@ -265,7 +265,8 @@ namespace MivorioPequenasEmpresasDocumento.Tests
 
         /// <summary>
         /// O serviço SOAP (document/literal) do provedor nesta máquina. Cada operação, de tantos parâmetros
-        /// quantos dados (ou na forma http://tempuri.org/ dos proxies), guarda o pedido e devolve as suas respostas pela ordem, a última daí em diante.
+        /// quantos dados (ou na forma http://tempuri.org/ dos proxies, ou na ABRASF, {operação}Request com a resposta em outputXML),
+        /// lê o pedido (um pedido mal formado não tem resposta), guarda-o e devolve as suas respostas pela ordem, a última daí em diante.
         /// </summary>
         private sealed class Servico : ServicoNoEndereco
         {
@@ -305,12 +306,17 @@ namespace MivorioPequenasEmpresasDocumento.Tests
                             "<input><soap:body use=\"literal\"/></input><output><soap:body use=\"literal\"/></output></operation>")) +
                         "</binding><service name=\"" + nome + "\"><port name=\"B\" binding=\"tns:B\"><soap:address location=\"" + BaseUrl + "\"/></port></service></definitions>", "text/xml");
                 var acao = pedido.Header("SOAPAction").Trim('"');
-                var operacao = acao.Substring(acao.LastIndexOf('/') + 1);
+                var operacao = acao.Substring(Math.Max(acao.LastIndexOf('/'), acao.LastIndexOf(':')) + 1);
                 XNamespace ns = acao.StartsWith("urn:t/") ? "urn:t" : "http://tempuri.org/";
                 var r = ns == "urn:t" ? "r" : operacao + "Result";
                 var fila = respostas[operacao];
+                var corpo = XElement.Parse(pedido.Body).Elements().Last().Elements().First();
                 Pedidos.Add(new KeyValuePair<string, string>(operacao, pedido.Body));
-                return SefazSvrs.Soap("http://schemas.xmlsoap.org/soap/envelope/", ns + (operacao + "Response"), new XElement(ns + r, fila.Count > 1 ? fila.Dequeue() : fila.Peek()));
+                var resposta = fila.Count > 1 ? fila.Dequeue() : fila.Peek();
+                if (corpo.Name.LocalName == operacao + "Request")
+                    return SefazSvrs.Soap("http://schemas.xmlsoap.org/soap/envelope/", new XElement(corpo.Name.Namespace + (operacao + "Response"),
+                        new XAttribute(XNamespace.Xmlns + "ns1", corpo.Name.Namespace), new XElement("outputXML", resposta)));
+                return SefazSvrs.Soap("http://schemas.xmlsoap.org/soap/envelope/", ns + (operacao + "Response"), new XElement(ns + r, resposta));
             }
         }
 
@@ -435,6 +441,76 @@ namespace MivorioPequenasEmpresasDocumento.Tests
                 var retorno = operacao == "CancelarNfse" ? nfse.Cancelar(new NFSECancelar { Prestador = prestador, Numero = "77" }) : nfse.Transmitir(NFSeSchemasTests.Nota());
 
                 Assert.Equal(new Dictionary<string, string> { ["E79"] = "Nota já cancelada\r\nCorreção: Consulte a nota", ["E10"] = "RPS já informado\r\nCorreção: Informe outro número" }, retorno.Mensagens);
+            }
+        }
+
+        private const string Aceito = "<EnviarLoteRpsResposta><NumeroLote>5</NumeroLote><DataRecebimento>2024-03-15T09:00:00</DataRecebimento><Protocolo>PROT-5301</Protocolo></EnviarLoteRpsResposta>";
+        private const string NotaDoLote = "<ConsultarLoteRpsResposta><ListaNfse><CompNfse><Nfse><InfNfse><Numero>7001</Numero></InfNfse></Nfse></CompNfse></ListaNfse></ConsultarLoteRpsResposta>";
+        private const string Repetido = "<EnviarLoteRpsResposta><ListaMensagemRetorno><MensagemRetorno><Codigo>E10</Codigo><Mensagem>RPS já informado</Mensagem>" +
+            "<Correcao>Informe outro número</Correcao></MensagemRetorno></ListaMensagemRetorno></EnviarLoteRpsResposta>";
+
+        /// <summary>
+        /// O cliente SOAP entrega ao provedor a resposta que o serviço dá em texto como marcação, e o pedido
+        /// chega bem formado (o envelope declara os prefixos que os corpos usam): o envio aceito dá ao chamador o
+        /// protocolo da resposta, com que o provedor consulta o lote (e a nota, onde a devolve); o RPS repetido
+        /// volta com o seu código nas mensagens.
+        /// </summary>
+        [Theory]
+        [InlineData(MunicipioNFSe.CanoasRS, "http://homologa.e-nfs.com.br/", "Execute", "Execute", true)]
+        [InlineData(MunicipioNFSe.SistemaProninV202, "http://pronin.teste/", "RecepcionarLoteRps", "ConsultarLoteRps", true)]
+        [InlineData(MunicipioNFSe.SistemaPronin, "http://pronin.teste/", "RecepcionarLoteRps", "ConsultarLoteRps", true)]
+        [InlineData(MunicipioNFSe.SistemaThema, "http://thema.teste/", "recepcionarLoteRpsLimitado", "consultarLoteRps", true)]
+        [InlineData(MunicipioNFSe.SistemaTiplan, "http://tiplan.teste/", "RecepcionarLoteRps", "ConsultarLoteRps", false)]
+        [InlineData(MunicipioNFSe.SistemaAbase, "http://testenfse.abase.com.br/", "RecepcionarLoteRps", "ConsultaLoteRps", true)]
+        [InlineData(MunicipioNFSe.SalvadorBA, "https://notahml.salvador.ba.gov.br/", "EnviarLoteRPS", "ConsultarLoteRPS", true)]
+        [InlineData(MunicipioNFSe.SistemaDigifred, "http://digifred.teste/", "RecepcionarLoteRps", "ConsultarLoteRps", true)]
+        [InlineData(MunicipioNFSe.SistemaFiorilli, "http://fiorilli.teste/", "recepcionarLoteRps", "ConsultarLoteRps", true)]
+        [InlineData(MunicipioNFSe.Itaituba, "http://itaituba.teste/", "recepcionarLoteRps", "ConsultarLoteRps", true)]
+        [InlineData(MunicipioNFSe.SistemaSmarapd, "http://smarapd.teste", "", "", true, "<codrecibo>PROT-5301</codrecibo>", NotaDoLote, "1", "Erro E10: RPS já informado")]
+        [InlineData(MunicipioNFSe.SistemaArrecadaMais, "https://www.arrecadamaiss.com.br/", "EnvNfe", "ConsultaNfe", true, "<okk>OK</okk>", "<okk>OK</okk>" + NotaDoLote, "", "<okk>E10 RPS já informado</okk>", null)]
+        public void O_envio_aceito_da_o_protocolo_e_o_RPS_repetido_o_seu_codigo(MunicipioNFSe municipio, string endereco, string envio, string consulta, bool devolveNota,
+            string aceito = Aceito, string nota = NotaDoLote, string codigo = "E10", string repetido = Repetido, string protocolo = "PROT-5301")
+        {
+            var respostas = envio == consulta ? new Dictionary<string, Queue<string>> { [envio] = new Queue<string>(new[] { aceito, nota, repetido }) }
+                : new Dictionary<string, Queue<string>> { [envio] = new Queue<string>(new[] { aceito, repetido }), [consulta] = new Queue<string>(new[] { nota }) };
+
+            using (var servico = new Servico(endereco, null, 0, respostas))
+            {
+                var nfse = new NFSE(municipio, CertificadoTeste.Certificado, Ambiente.Homologacao, new NFSEConfiguracao { EnderecoWsdl = endereco });
+
+                var retorno = nfse.Transmitir(NFSeSchemasTests.Nota());
+                Assert.Equal(protocolo, retorno.Protocolo);
+                Assert.Contains(protocolo ?? "", servico.Pedidos.Last(p => p.Key == consulta).Value);
+                Assert.Equal(devolveNota, (retorno.Xml + retorno.XmlConsulta).Contains("<Numero>7001</Numero>"));
+
+                Assert.Contains("RPS já informado", Assert.Contains(codigo, nfse.Transmitir(NFSeSchemasTests.Nota()).Mensagens));
+            }
+        }
+
+        /// <summary>
+        /// Feira de Santana e Natal mandam ao endereço do ambiente a operação com o cabeçalho e a mensagem: o lote aceito dá
+        /// o protocolo e o recusado, o seu código (Feira de Santana lança a resposta sem protocolo).
+        /// </summary>
+        [Theory]
+        [InlineData(MunicipioNFSe.FeiraDeSantanaBA, "https://feiradesantanaba.webiss.com.br/servicos/wsnfse_homolog/")]
+        [InlineData(MunicipioNFSe.NatalRN, "https://wsnfsev1homologacao.natal.rn.gov.br:8443/")]
+        public void O_cabecalho_e_a_mensagem_vao_ao_endereco_do_ambiente(MunicipioNFSe municipio, string endereco)
+        {
+            XNamespace ns = "http://tempuri.org/";
+            var respostas = new Dictionary<string, Queue<string>> { ["RecepcionarLoteRps"] = new Queue<string>(new[] { Aceito, Repetido }), ["ConsultarLoteRps"] = new Queue<string>(new[] { NotaDoLote }) };
+
+            using (var servico = new Servico(endereco, null, 0, respostas))
+            {
+                var nfse = new NFSE(municipio, CertificadoTeste.Certificado, Ambiente.Homologacao, new NFSEConfiguracao());
+
+                Assert.Equal("PROT-5301", nfse.Transmitir(NFSeSchemasTests.Nota()).Protocolo);
+                var recusa = municipio == MunicipioNFSe.FeiraDeSantanaBA ? Assert.ThrowsAny<Exception>(() => nfse.Transmitir(NFSeSchemasTests.Nota())).Message
+                    : string.Concat(nfse.Transmitir(NFSeSchemasTests.Nota()).Mensagens.Keys);
+
+                Assert.Contains("E10", recusa);
+                var operacao = XElement.Parse(servico.Pedidos[0].Value).Descendants(ns + "RecepcionarLoteRps").Single();
+                Assert.StartsWith("<cabecalho", (string)operacao.Element(ns + "nfseCabecMsg"));
+                Assert.Contains("<EnviarLoteRpsEnvio", (string)operacao.Element(ns + "nfseDadosMsg"));
             }
         }
 

@@ -44,10 +44,12 @@ namespace LocalApi
         }
 
         /// <summary>The SOAP answer (1.1 or 1.2, as the request came) whose body holds the result element.</summary>
-        public static LocalResponse Soap(XNamespace soap, XName resultado, XElement conteudo)
+        public static LocalResponse Soap(XNamespace soap, XName resultado, XElement conteudo) => Soap(soap, new XElement(resultado, conteudo));
+
+        public static LocalResponse Soap(XNamespace soap, XElement resposta)
         {
             var envelope = new XElement(soap + "Envelope", new XAttribute(XNamespace.Xmlns + "soap", soap),
-                new XElement(soap + "Body", new XElement(resultado, conteudo)));
+                new XElement(soap + "Body", resposta));
             return LocalResponse.Text(200, envelope.ToString(SaveOptions.DisableFormatting), (soap == Soap12 ? "application/soap+xml" : "text/xml") + "; charset=utf-8");
         }
 

@@ -67,10 +67,29 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Natalense.Resourc
     public partial class ListaMensagemRetornoMensagemRetorno
     {
     }
-    /// <summary>Cliente SOAP 1.1 do provedor (envia o XML no Body com o método como SOAPAction).</summary>
+    /// <summary>
+    /// Cliente SOAP 1.1 do provedor: envia ao endereço do ambiente a operação com as duas partes da
+    /// entrada (input: nfseCabecMsg, nfseDadosMsg) e devolve a saída do ambiente (output) com o texto da resposta em outputXML.
+    /// </summary>
     public partial class NatalWsService : global::Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Class.SoapWebService
     {
-        public NatalWsService(global::Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Enums.Operation p0, global::Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Enums.Ambiente p1, global::System.Security.Cryptography.X509Certificates.X509Certificate2 p2) : base(null, p2) { }
+        private readonly bool homologacao;
+
+        public NatalWsService(global::Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Enums.Operation p0, global::Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Enums.Ambiente p1, global::System.Security.Cryptography.X509Certificates.X509Certificate2 p2)
+            : base(p1 == global::Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Enums.Ambiente.Producao
+                ? "https://wsnfsev1.natal.rn.gov.br:8444/axis2/services/NfseWSServiceV1?wsdl"
+                : "https://wsnfsev1homologacao.natal.rn.gov.br:8443/axis2/services/NfseWSServiceV1?wsdl", p2)
+        {
+            homologacao = p1 == global::Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Enums.Ambiente.Homologacao;
+        }
+
+        public override T ExecuteMethod<T>(string methodName, params object[] parameters)
+        {
+            dynamic input = parameters[0];
+            string outputXML = CallWebService(methodName, Mensagem(methodName, input.nfseCabecMsg, input.nfseDadosMsg)).Value;
+            return (T)(homologacao ? (object)new global::Mivorio.PequenasEmpresas.DocumentosEletronicos.WsNotaNatalenseHomologacao.output { outputXML = outputXML }
+                : new global::Mivorio.PequenasEmpresas.DocumentosEletronicos.WsNotaNatalenseProducao.output { outputXML = outputXML });
+        }
     }
     [System.Xml.Serialization.XmlType(Namespace = "http://www.w3.org/2000/09/xmldsig#")]
     [System.Xml.Serialization.XmlRoot("Signature", Namespace = "http://www.w3.org/2000/09/xmldsig#", IsNullable = false)]
