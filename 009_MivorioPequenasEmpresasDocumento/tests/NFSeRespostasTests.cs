@@ -564,5 +564,181 @@ namespace MivorioPequenasEmpresasDocumento.Tests
                 Assert.Contains("<cod_verificador_autenticidade>831900000001</cod_verificador_autenticidade>", consulta.Xml);
             }
         }
+
+        /// <summary>
+        /// O serviço ABRASF de lotes nesta máquina (SOAP http://tempuri.org/, a mensagem no último parâmetro):
+        /// o lote recebido dá o protocolo, e a consulta por ele, a nota do RPS ou, se o prestador já o
+        /// informou, o E10; o cancelamento da nota confirma o pedido ou, se ela já foi cancelada, volta com o E79.
+        /// </summary>
+        private sealed class ServicoLote : ServicoNoEndereco
+        {
+            private readonly List<string> rps = new List<string>();
+            private readonly List<XElement> lotes = new List<XElement>();
+            private readonly HashSet<string> canceladas = new HashSet<string>();
+
+            public ServicoLote(string endereco)
+                : base(endereco)
+            {
+            }
+
+            private static XElement Recusa(string raiz, string codigo, string mensagem) => new XElement(raiz, new XElement("ListaMensagemRetorno", new XElement("MensagemRetorno",
+                new XElement("Codigo", codigo), new XElement("Mensagem", mensagem), new XElement("Correcao", "Consulte a nota"))));
+
+            protected override LocalResponse Handle(LocalRequest pedido)
+            {
+                XNamespace soap = "http://schemas.xmlsoap.org/soap/envelope/", ns = "http://tempuri.org/";
+                var operacao = XDocument.Parse(pedido.Body).Root.Element(soap + "Body").Elements().Single();
+                var mensagem = XElement.Parse(operacao.Elements().Last().Value);
+                string Valor(string nome) => mensagem.Descendants().First(e => e.Name.LocalName == nome).Value;
+                XElement resposta;
+                if (operacao.Name.LocalName == "RecepcionarLoteRps")
+                {
+                    var chave = Valor("Cnpj") + "/" + Valor("IdentificacaoRps");
+                    lotes.Add(rps.Contains(chave) ? Recusa("ConsultarLoteRpsResposta", "E10", "RPS já informado") : new XElement("ConsultarLoteRpsResposta",
+                        new XElement("ListaNfse", new XElement("CompNfse", new XElement("Nfse", new XElement("InfNfse", new XElement("Numero", rps.Count + 1)))))));
+                    rps.Add(chave);
+                    resposta = new XElement("EnviarLoteRpsResposta", new XElement("NumeroLote", Valor("NumeroLote")), new XElement("Protocolo", "PROT-" + lotes.Count));
+                }
+                else if (operacao.Name.LocalName == "ConsultarLoteRps")
+                    resposta = lotes[int.Parse(Valor("Protocolo").Substring(5)) - 1];
+                else
+                    resposta = canceladas.Add(Valor("Cnpj") + "/" + Valor("Numero")) ? new XElement("CancelarNfseResposta", new XElement("Cancelamento", new XElement("Confirmacao", mensagem.Elements())))
+                        : Recusa("CancelarNfseResposta", "E79", "Nota já cancelada");
+                return SefazSvrs.Soap(soap, ns + (operacao.Name.LocalName + "Response"), new XElement(ns + (operacao.Name.LocalName + "Result"), resposta.ToString(SaveOptions.DisableFormatting)));
+            }
+        }
+
+        /// <summary>
+        /// Porto Velho e Nova Itaberaba (Pronin) enviam o lote e o consultam pelo protocolo: o envio volta
+        /// com o protocolo e a nota, o do mesmo RPS com o E10 do serviço; o cancelamento é confirmado e o
+        /// da nota já cancelada volta com o E79.
+        /// </summary>
+        [Theory]
+        [InlineData(MunicipioNFSe.PortoVelho, "http://homologacao.semfazonline.com/")]
+        [InlineData(MunicipioNFSe.NovaItaberaba, "http://nfse2.patobranco.pr.gov.br/")]
+        public void O_lote_e_consultado_pelo_protocolo_e_a_nota_cancelada(MunicipioNFSe municipio, string endereco)
+        {
+            using (new ServicoLote(endereco))
+            {
+                var nfse = new NFSE(municipio, CertificadoTeste.Certificado, Ambiente.Homologacao, new NFSEConfiguracao());
+                var prestador = NFSeSchemasTests.Nota().Prestador;
+
+                var envio = nfse.Transmitir(NFSeSchemasTests.Nota());
+                var repetido = nfse.Transmitir(NFSeSchemasTests.Nota());
+                var consulta = nfse.Consultar(new NFSEConsultar { Prestador = prestador, Protocolo = envio.Protocolo });
+                var cancelamento = nfse.Cancelar(new NFSECancelar { Prestador = prestador, Numero = "1" });
+
+                Assert.Equal("PROT-1", envio.Protocolo);
+                Assert.All(new[] { envio, consulta, cancelamento }, r => Assert.Empty(r.Mensagens));
+                Assert.All(new[] { envio, consulta }, r => Assert.Contains("<Numero>1</Numero>", r.Xml));
+                Assert.StartsWith("RPS já informado", Assert.Contains("E10", repetido.Mensagens));
+                Assert.Contains("InfPedidoCancelamento", cancelamento.Xml);
+                Assert.StartsWith("Nota já cancelada", Assert.Contains("E79", nfse.Cancelar(new NFSECancelar { Prestador = prestador, Numero = "1" }).Mensagens));
+            }
+        }
+
+        /// <summary>
+        /// O serviço de notas de Londrina e do SisNfe nesta máquina (o WSDL, por GET, dá os tipos que o
+        /// provedor copia): GerarNota guarda o RPS e devolve o número da nota e a nota (os campos do RPS) ou,
+        /// se o prestador já informou o RPS, o E10; CancelarNota, o E79 à nota já cancelada;
+        /// ConsultarNfseServicoPrestado, a nota. Os erros vêm na lista DescricaoErros.
+        /// </summary>
+        private sealed class ServicoNotas : ServicoNoEndereco
+        {
+            private readonly List<XElement> notas = new List<XElement>();
+            private readonly HashSet<string> canceladas = new HashSet<string>();
+
+            public ServicoNotas(string endereco)
+                : base(endereco)
+            {
+            }
+
+            private static string Tipo(string nome, string campos) => "<s:complexType name=\"" + nome + "\"><s:sequence>" + string.Concat(campos.Split(' ').Select(c => c.Split(':')).Select(c =>
+                "<s:element name=\"" + c[0] + "\" type=\"" + (c.Length > 1 ? "s:int" : "s:string") + "\"/>")) + "</s:sequence></s:complexType>";
+
+            private string Wsdl()
+            {
+                var operacoes = new[] { new[] { "GerarNota", "tcDescricaoRps", "tns:tcRetornoNota" }, new[] { "CancelarNota", "tcDescricaoCancelaNota", "tns:tcRetornoNota" },
+                    new[] { "ConsultarNfseServicoPrestado", "tcConsultarNfseServicoPrestadoEnvio", "s:string" } };
+                return "<definitions xmlns=\"http://schemas.xmlsoap.org/wsdl/\" xmlns:soap=\"http://schemas.xmlsoap.org/wsdl/soap/\" xmlns:s=\"http://www.w3.org/2001/XMLSchema\" " +
+                    "xmlns:tns=\"urn:t\" targetNamespace=\"urn:t\"><types><s:schema elementFormDefault=\"qualified\" targetNamespace=\"urn:t\">" +
+                    Tipo("tcDescricaoRps", "cnpj rps_num:int rps_serie valor tomador_cnpj") + Tipo("tcDescricaoCancelaNota", "cnpj nota:int") +
+                    Tipo("tcConsultarNfseServicoPrestadoEnvio", "cnpj numero_nfse:int") + Tipo("tcRetornoNota", "Resultado:int Nota") +
+                    Tipo("tcEstruturaDescricaoErros", "DescricaoProcesso DescricaoErro").Replace("</s:sequence>", "</s:sequence><s:attribute name=\"id\" type=\"s:string\"/>") +
+                    "<s:complexType name=\"Erros\"><s:sequence><s:element name=\"tcEstruturaDescricaoErros\" type=\"tns:tcEstruturaDescricaoErros\" minOccurs=\"0\" maxOccurs=\"unbounded\"/></s:sequence></s:complexType>" +
+                    string.Concat(operacoes.Select(o => "<s:element name=\"" + o[0] + "\"><s:complexType><s:sequence><s:element name=\"dados\" type=\"tns:" + o[1] + "\"/></s:sequence></s:complexType></s:element>" +
+                        "<s:element name=\"" + o[0] + "Response\"><s:complexType><s:sequence><s:element name=\"" + o[0] + "Result\" type=\"" + o[2] + "\"/>" +
+                        "<s:element name=\"DescricaoErros\" type=\"tns:Erros\"/></s:sequence></s:complexType></s:element>")) + "</s:schema></types>" +
+                    string.Concat(operacoes.Select(o => "<message name=\"" + o[0] + "In\"><part name=\"parameters\" element=\"tns:" + o[0] + "\"/></message>" +
+                        "<message name=\"" + o[0] + "Out\"><part name=\"parameters\" element=\"tns:" + o[0] + "Response\"/></message>")) +
+                    "<portType name=\"P\">" + string.Concat(operacoes.Select(o => "<operation name=\"" + o[0] + "\"><input message=\"tns:" + o[0] + "In\"/><output message=\"tns:" + o[0] + "Out\"/></operation>")) +
+                    "</portType><binding name=\"B\" type=\"tns:P\"><soap:binding transport=\"http://schemas.xmlsoap.org/soap/http\"/>" +
+                    string.Concat(operacoes.Select(o => "<operation name=\"" + o[0] + "\"><soap:operation soapAction=\"urn:t/" + o[0] + "\" style=\"document\"/>" +
+                        "<input><soap:body use=\"literal\"/></input><output><soap:body use=\"literal\"/></output></operation>")) +
+                    "</binding><service name=\"ModuloEmissorNFSe\"><port name=\"B\" binding=\"tns:B\"><soap:address location=\"" + BaseUrl + "\"/></port></service></definitions>";
+            }
+
+            protected override LocalResponse Handle(LocalRequest pedido)
+            {
+                if (pedido.Method == "GET")
+                    return LocalResponse.Text(200, Wsdl(), "text/xml");
+                XNamespace soap = "http://schemas.xmlsoap.org/soap/envelope/";
+                var operacao = XDocument.Parse(pedido.Body).Root.Element(soap + "Body").Elements().Single();
+                var dados = operacao.Elements().First();
+                string Campo(XElement e, string nome) => (string)e.Elements().FirstOrDefault(c => c.Name.LocalName == nome);
+                string erro = null, numero = null;
+                if (operacao.Name.LocalName == "GerarNota")
+                {
+                    if (notas.Any(n => new[] { "cnpj", "rps_num", "rps_serie" }.All(c => Campo(n, c) == Campo(dados, c))))
+                        erro = "E10 RPS já informado";
+                    else
+                        notas.Add(dados);
+                    numero = erro == null ? notas.Count.ToString() : null;
+                }
+                else
+                    numero = Campo(dados, "nota") ?? Campo(dados, "numero_nfse");
+                if (operacao.Name.LocalName == "CancelarNota" && !canceladas.Add(Campo(dados, "cnpj") + "/" + numero))
+                    erro = "E79 Nota já cancelada";
+                var nota = numero == null ? null : "<?xml version=\"1.0\" encoding=\"utf-8\"?>" + new XElement("nfse", new XElement("numero_nfse", numero),
+                    notas[int.Parse(numero) - 1].Elements().Select(c => new XElement(c.Name.LocalName, c.Value))).ToString(SaveOptions.DisableFormatting);
+                XNamespace ns = operacao.Name.Namespace;
+                var resultado = operacao.Name.LocalName == "ConsultarNfseServicoPrestado" ? (object)nota
+                    : new[] { new XElement(ns + "Resultado", erro == null ? 1 : 0), new XElement(ns + "Nota", numero), new XElement(ns + "xml", nota) };
+                var erros = new XElement(ns + "DescricaoErros", erro == null ? null : new XElement(ns + "tcEstruturaDescricaoErros", new XAttribute("id", erro.Substring(0, 3)),
+                    new XElement(ns + "DescricaoProcesso", operacao.Name.LocalName), new XElement(ns + "DescricaoErro", erro.Substring(4))));
+                return LocalResponse.Text(200, new XElement(soap + "Envelope", new XElement(soap + "Body", new XElement(ns + (operacao.Name.LocalName + "Response"),
+                    new XElement(ns + (operacao.Name.LocalName + "Result"), resultado), erros))).ToString(), "text/xml; charset=utf-8");
+            }
+        }
+
+        /// <summary>
+        /// Londrina e o SisNfe: o serviço recebe os campos do RPS e o envio volta com a nota (e, em
+        /// Londrina, o número dela como protocolo); o do mesmo RPS volta com o E10 e o segundo
+        /// cancelamento com o E79, que o serviço dá na lista DescricaoErros.
+        /// </summary>
+        [Theory]
+        [InlineData(MunicipioNFSe.LondrinaPR, "http://testeiss.londrina.pr.gov.br/", "1")]
+        [InlineData(MunicipioNFSe.SistemaSisNfe, "http://homologacao.bauru.sp.gov.br/", "")]
+        public void O_envio_volta_com_a_nota_e_a_recusa_com_os_erros_do_servico(MunicipioNFSe municipio, string endereco, string protocolo)
+        {
+            using (new ServicoNotas(endereco))
+            {
+                var nfse = new NFSE(municipio, CertificadoTeste.Certificado, Ambiente.Homologacao, new NFSEConfiguracao());
+                var dados = NFSeSchemasTests.Nota();
+                var cancelamento = new NFSECancelar { Prestador = dados.Prestador, Numero = "1", MotivoCancelamento = "Erro", Usuario = dados.Usuario, Senha = dados.Senha };
+
+                var envio = nfse.Transmitir(dados);
+                var repetido = nfse.Transmitir(NFSeSchemasTests.Nota());
+
+                Assert.Empty(envio.Mensagens);
+                Assert.Equal(protocolo, envio.Protocolo);
+                var nota = XElement.Parse(envio.Xml);
+                Assert.Equal(new[] { "1", "12345678909" }, new[] { "numero_nfse", "tomador_cnpj" }.Select(c => (string)nota.Element(c)));
+                Assert.Contains("100", (string)nota.Element("valor"));
+                Assert.Contains("RPS já informado", Assert.Contains("E10", repetido.Mensagens));
+                Assert.Empty(nfse.Cancelar(cancelamento).Mensagens);
+                Assert.Contains("Nota já cancelada", Assert.Contains("E79", nfse.Cancelar(cancelamento).Mensagens));
+            }
+        }
     }
 }

@@ -1,4 +1,7 @@
 // Layout classes and enums that the code of this namespace uses, with the members it uses.
+using System.Linq;
+using Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IssLondrina.Resources.Extensions;
+
 namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IssLondrina.Resources.Class
 {
     public partial class tcConsultarNfseServicoPrestadoEnvio
@@ -74,9 +77,20 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IssLondrina.Resou
         public int Resultado { get; set; }
         public string Nota { get; set; }
     }
-    /// <summary>Cliente SOAP 1.1 do provedor (envia o XML no Body com o método como SOAPAction).</summary>
-    public partial class WebServiceLondrina : global::Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Class.SoapWebService
+    /// <summary>
+    /// Cliente do serviço compilado do WSDL (WebService): os objetos do provedor vão copiados nos tipos
+    /// do serviço (CastExtensions) e voltam o retorno e os parâmetros de saída (a lista de erros), nessa ordem.
+    /// </summary>
+    public partial class WebServiceLondrina : global::Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Class.WebService
     {
-        public WebServiceLondrina(string p0, string p1, global::System.Security.Cryptography.X509Certificates.X509Certificate2 p2) : base(p0, p2) { }
+        public WebServiceLondrina(string wsdl, string serviceName, global::System.Security.Cryptography.X509Certificates.X509Certificate2 certificado) : base(wsdl, serviceName, certificado) { }
+
+        public override T ExecuteMethod<T>(string methodName, params object[] parameters)
+        {
+            var metodo = GetRemoteMethodInfo(methodName);
+            var remotos = parameters.Concat(new object[metodo.GetParameters().Length - parameters.Length]).ToArray()
+                .CastMany(metodo.GetParameters().Select(p => p.ParameterType).ToArray());
+            return (T)(object)new[] { metodo.Invoke(WebServiceInstance, remotos) }.Concat(remotos.Skip(parameters.Length)).ToArray();
+        }
     }
 }
