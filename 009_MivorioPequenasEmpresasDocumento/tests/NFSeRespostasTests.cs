@@ -316,7 +316,7 @@ namespace MivorioPequenasEmpresasDocumento.Tests
                 if (corpo.Name.LocalName == operacao + "Request")
                     return SefazSvrs.Soap("http://schemas.xmlsoap.org/soap/envelope/", new XElement(corpo.Name.Namespace + (operacao + "Response"),
                         new XAttribute(XNamespace.Xmlns + "ns1", corpo.Name.Namespace), new XElement("outputXML", resposta)));
-                return SefazSvrs.Soap("http://schemas.xmlsoap.org/soap/envelope/", ns + (operacao + "Response"), new XElement(ns + r, resposta));
+                return SefazSvrs.Soap("http://schemas.xmlsoap.org/soap/envelope/", ns + (operacao + "Response"), new XElement(ns + r, xml && resposta != "" ? XElement.Parse(resposta) : (object)resposta));
             }
         }
 
@@ -367,9 +367,9 @@ namespace MivorioPequenasEmpresasDocumento.Tests
 
         /// <summary>
         /// O elemento assinado sozinho (a assinatura que aponta o seu Id) tem o nome e o namespace que tem
-        /// no pedido: cada assinatura confere no pedido como o serviço o recebe (a mensagem do corpo SOAP,
-        /// o lote que ela leva, ou o texto nfseDadosMsg); o envio de Curitiba, sem protocolo na resposta, termina em exceção
-        /// (o nó Protocolo é obrigatório).
+        /// no pedido, e cada Id é de um só elemento: cada assinatura confere no pedido como o serviço o recebe
+        /// (a mensagem do corpo SOAP, o documento que ela leva, ou o que leva em texto, como nfseDadosMsg);
+        /// o envio de Curitiba e o de João Pessoa, sem protocolo na resposta, terminam em exceção, e o de Foz do Iguaçu é recusado.
         /// </summary>
         [Theory]
         [InlineData(MunicipioNFSe.SistemaSimpliss, "https://wsblumenau.simplissweb.com.br/", "GerarNfse")]
@@ -377,23 +377,32 @@ namespace MivorioPequenasEmpresasDocumento.Tests
         [InlineData(MunicipioNFSe.BlumenauSC, "http://simpliss.teste/", "GerarNfse")]
         [InlineData(MunicipioNFSe.BlumenauSC, "http://simpliss.teste/", "CancelarNfse")]
         [InlineData(MunicipioNFSe.FozDoIguacu, "http://homologa.nfse.pmfi.pr.gov.br/", "CancelamentoNFSE")]
-        [InlineData(MunicipioNFSe.CuritibaPR, "http://pilotoisscuritiba.curitiba.pr.gov.br/", "RecepcionarLoteRps")]
-        public void As_assinaturas_conferem_no_pedido_recebido(MunicipioNFSe municipio, string endereco, string operacao)
+        [InlineData(MunicipioNFSe.FozDoIguacu, "http://homologa.nfse.pmfi.pr.gov.br/", "RecebeLoteRPS", null, "NFSEWS", 1,
+            "<EnviarLoteRpsResposta xmlns=\"http://www.abrasf.org.br/ABRASF/arquivos/nfse.xsd\">" + Recusa + "</EnviarLoteRpsResposta>")]
+        [InlineData(MunicipioNFSe.CuritibaPR, "http://pilotoisscuritiba.curitiba.pr.gov.br/", "RecepcionarLoteRps", typeof(InvalidOperationException))]
+        [InlineData(MunicipioNFSe.SistemaThema, "http://thema.teste/", "recepcionarLoteRpsLimitado")]
+        [InlineData(MunicipioNFSe.SistemaFiorilli, "http://fiorilli.teste/", "recepcionarLoteRps")]
+        [InlineData(MunicipioNFSe.SistemaFiorilli, "http://fiorilli.teste/", "CancelarNfse")]
+        [InlineData(MunicipioNFSe.Itaituba, "http://itaituba.teste/", "recepcionarLoteRps")]
+        [InlineData(MunicipioNFSe.Itaituba, "http://itaituba.teste/", "CancelarNfse")]
+        [InlineData(MunicipioNFSe.JoaoPessoaPB, "https://nfsehomolog.joaopessoa.pb.gov.br:8443/", "RecepcionarLoteRps", typeof(Exception), "NfseWSService", 2)]
+        public void As_assinaturas_conferem_no_pedido_recebido(MunicipioNFSe municipio, string endereco, string operacao, Type excecao = null, string nome = "NFSEWS", int parametros = 1, string resposta = "")
         {
-            using (var servico = new Servico(endereco, "NFSEWS", 1, new Dictionary<string, Queue<string>> { [operacao] = new Queue<string>(new[] { "" }) }, municipio == MunicipioNFSe.FozDoIguacu))
+            using (var servico = new Servico(endereco, nome, parametros, new Dictionary<string, Queue<string>> { [operacao] = new Queue<string>(new[] { resposta }) }, municipio == MunicipioNFSe.FozDoIguacu))
             {
                 var nfse = new NFSE(municipio, CertificadoTeste.Certificado, Ambiente.Homologacao, new NFSEConfiguracao { EnderecoWsdl = endereco });
-                if (operacao == "GerarNfse")
-                    nfse.Transmitir(NFSeSchemasTests.Nota());
-                else if (operacao == "RecepcionarLoteRps")
-                    Assert.Throws<InvalidOperationException>(() => nfse.Transmitir(NFSeSchemasTests.Nota()));
+                Action enviar = () => nfse.Transmitir(NFSeSchemasTests.Nota());
+                if (operacao.Contains("ancel"))
+                    enviar = () => nfse.Cancelar(new NFSECancelar { Prestador = NFSeSchemasTests.Nota().Prestador, Numero = "77" });
+                if (excecao == null)
+                    enviar();
                 else
-                    nfse.Cancelar(new NFSECancelar { Prestador = NFSeSchemasTests.Nota().Prestador, Numero = "77" });
+                    Assert.Throws(excecao, enviar);
 
                 var mensagem = XElement.Parse(servico.Pedidos.Single().Value).Elements().Last().Elements().Single();
-                var dados = mensagem.Descendants().SingleOrDefault(e => e.Name.LocalName == "nfseDadosMsg");
-                var lote = mensagem.Descendants().SingleOrDefault(e => e.Name.LocalName == "EnviarLoteRpsEnvio") ?? mensagem;
-                var pedido = XmlUtils.GetXmlDocument(dados?.Value ?? lote.ToString(SaveOptions.DisableFormatting));
+                var dados = mensagem.Descendants().LastOrDefault(e => !e.HasElements && e.Value.StartsWith("<"));
+                var documento = mensagem.Descendants().FirstOrDefault(e => e.Name.LocalName.EndsWith("Envio")) ?? mensagem;
+                var pedido = XmlUtils.GetXmlDocument(dados?.Value ?? documento.ToString(SaveOptions.DisableFormatting));
                 Assert.NotEqual(0, CertificadoTeste.Conferir(pedido));
             }
         }

@@ -793,6 +793,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJoaoPessoa
         {
             return new tcInfDeclaracaoPrestacaoServico
             {
+                Id = "declaracao" + GetNumeroLote() + GetSerieRps(),
                 Rps = GetDetalheRps(),
                 OptanteSimplesNacional = IsOptanteSimplesNacional(),
                 IncentivoFiscal = IsIncentivoFiscal(),

@@ -107,7 +107,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseNet
 			return new tcLoteRps
 					   {
 						   Cnpj = NFSETransmitir.Prestador.CPFCNPJ,
-						   id = "rps" + NFSETransmitir.Numero + NFSETransmitir.Serie,
+						   id = "lote" + NFSETransmitir.Numero + NFSETransmitir.Serie,
 						   InscricaoMunicipal = NFSETransmitir.Prestador.IM,
 						   NumeroLote = NFSETransmitir.Numero,
 						   QuantidadeRps = 1,

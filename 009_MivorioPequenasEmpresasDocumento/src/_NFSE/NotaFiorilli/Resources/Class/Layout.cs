@@ -1,6 +1,7 @@
 // Layout classes and enums that the code of this namespace uses, with the members it uses.
 namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaFiorilli.Resources.Class
 {
+    [System.Xml.Serialization.XmlRoot(Namespace = "http://ws.issweb.fiorilli.com.br/")]
     public partial class CancelarNfseEnvio
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaFiorilli.Resources.Class.tcPedidoCancelamento Pedido { get; set; }
@@ -8,11 +9,13 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaFiorilli.Reso
     public partial class CancelarNfseEnvioPedido
     {
     }
+    [System.Xml.Serialization.XmlRoot(Namespace = "http://ws.issweb.fiorilli.com.br/")]
     public partial class ConsultarLoteRpsEnvio
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaFiorilli.Resources.Class.tcIdentificacaoPrestador Prestador { get; set; }
         public string Protocolo { get; set; }
     }
+    [System.Xml.Serialization.XmlRoot(Namespace = "http://ws.issweb.fiorilli.com.br/")]
     public partial class EnviarLoteRpsEnvio
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaFiorilli.Resources.Class.tcLoteRps LoteRps { get; set; }
@@ -145,6 +148,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaFiorilli.Reso
         public string versao { get; set; }
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaFiorilli.Resources.Class.tcCpfCnpj CpfCnpj { get; set; }
     }
+    [System.Xml.Serialization.XmlRoot("Pedido", Namespace = "http://ws.issweb.fiorilli.com.br/")]
     public partial class tcPedidoCancelamento
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaFiorilli.Resources.Class.tcInfPedidoCancelamento InfPedidoCancelamento { get; set; }

@@ -96,6 +96,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaThema.Resourc
         [System.Xml.Serialization.XmlAttribute]
         public string id { get; set; }
     }
+    [System.Xml.Serialization.XmlRoot("InfRps")]
     public partial class tcInfRps
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaThema.Resources.Class.tcIdentificacaoRps IdentificacaoRps { get; set; }
