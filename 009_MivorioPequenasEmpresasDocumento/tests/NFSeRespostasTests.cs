@@ -496,6 +496,19 @@ namespace MivorioPequenasEmpresasDocumento.Tests
             }
         }
 
+        /// <summary>O IssOnline manda a nota em NOTAS, como NOTA, onde o serviço lê o RPS.</summary>
+        [Fact]
+        public void O_IssOnline_manda_o_RPS_em_NOTAS_NOTA()
+        {
+            using (var servico = new Servico("http://issonline.teste/", "Nfse", 4, new Dictionary<string, Queue<string>> { ["Execute"] = new Queue<string>(new[] { "" }) }))
+            {
+                new NFSE(MunicipioNFSe.SistemaIssOnline, CertificadoTeste.Certificado, Ambiente.Homologacao, new NFSEConfiguracao { EnderecoWsdl = "http://issonline.teste/" }).Transmitir(NFSeSchemasTests.Nota());
+
+                var nfse = XElement.Parse((string)XElement.Parse(servico.Pedidos.Single().Value).Descendants().Single(e => e.Name.LocalName == "p3"));
+                Assert.Equal("0000-0000-0077", (string)nfse.Element("NOTAS").Element("NOTA").Element("RPS"));
+            }
+        }
+
         /// <summary>
         /// Feira de Santana e Natal mandam ao endereço do ambiente a operação com o cabeçalho e a mensagem: o lote aceito dá
         /// o protocolo e o recusado, o seu código (Feira de Santana lança a resposta sem protocolo).

@@ -8,6 +8,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IssOnline.Resourc
     }
     public partial class NOTAS
     {
+        [System.Xml.Serialization.XmlElement("NOTA")]
         public global::System.Collections.Generic.List<global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IssOnline.NOTA> NOTA { get; set; }
     }
 }
