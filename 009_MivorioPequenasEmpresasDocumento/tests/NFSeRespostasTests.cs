@@ -496,6 +496,29 @@ namespace MivorioPequenasEmpresasDocumento.Tests
             }
         }
 
+        /// <summary>
+        /// Vitória consulta pelo protocolo o lote aceito: o processado (situação 4) dá a nota em Xml, e o processado
+        /// com erro (situação 3), os códigos da lista de mensagens.
+        /// </summary>
+        [Fact]
+        public void Vitoria_da_a_nota_do_lote_processado_e_os_erros_do_recusado()
+        {
+            var respostas = new Dictionary<string, Queue<string>> { ["RecepcionarLoteRps"] = new Queue<string>(new[] { Aceito }),
+                ["ConsultarLoteRps"] = new Queue<string>(new[] { NotaDoLote.Replace("<ListaNfse>", "<Situacao>4</Situacao><ListaNfse>"), "<ConsultarLoteRpsResposta><Situacao>3</Situacao>" + Recusa + "</ConsultarLoteRpsResposta>" }) };
+
+            using (var servico = new Servico("https://wsnfse.vitoria.es.gov.br/", "NotaFiscalService", 1, respostas))
+            {
+                var nfse = new NFSE(MunicipioNFSe.VitoriaES, CertificadoTeste.Certificado, Ambiente.Homologacao, new NFSEConfiguracao());
+
+                var aceito = nfse.Transmitir(NFSeSchemasTests.Nota());
+                Assert.Equal("PROT-5301", aceito.Protocolo);
+                Assert.Contains("<Numero>7001</Numero>", aceito.Xml);
+                Assert.Contains("PROT-5301", servico.Pedidos.Last().Value);
+
+                Assert.Equal(new[] { "E79", "E10" }, nfse.Transmitir(NFSeSchemasTests.Nota()).Mensagens.Keys);
+            }
+        }
+
         /// <summary>O IssOnline manda a nota em NOTAS, como NOTA, onde o serviço lê o RPS.</summary>
         [Fact]
         public void O_IssOnline_manda_o_RPS_em_NOTAS_NOTA()

@@ -22,10 +22,13 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaIsIss.Resourc
     {
         public int Situacao { get; set; }
         [System.Xml.Serialization.XmlElement("ListaNfse", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaIsIss.Resources.Class.ConsultarLoteRpsRespostaListaNfse))]
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaIsIss.Resources.Class.ListaMensagemRetorno))]
         public object Item { get; set; }
     }
     public partial class ConsultarLoteRpsRespostaListaNfse
     {
+        [System.Xml.Serialization.XmlAnyElement]
+        public global::System.Xml.XmlElement[] Any { get; set; }
     }
     public partial class EnviarLoteRpsEnvio
     {
