@@ -102,9 +102,9 @@ namespace MivorioPequenasEmpresasDocumento.Tests
         [InlineData("NotaNotaLegal", "GetMensagensRetorno", "CancelarNfseResposta", "")]
         [InlineData("NotaNotaLegal", "GetMensagensRetorno", "ConsultarLoteRpsResposta", "")]
         [InlineData("NotaNotaLegal", "GetMensagensRetorno", "GerarNfseResposta", "")]
-        [InlineData("NotaProdata", "GetMensagensRetorno", "EnviarLoteRpsResposta", "")]
-        [InlineData("NotaProdata", "GetMensagensRetorno", "CancelarNfseResposta", "")]
-        [InlineData("NotaProdata", "GetMensagensRetorno", "ConsultarNfseRpsResposta", "")]
+        [InlineData("NotaProdata", "GetMensagensRetorno", "EnviarLoteRpsResposta", "http://www.abrasf.org.br/nfse.xsd")]
+        [InlineData("NotaProdata", "GetMensagensRetorno", "CancelarNfseResposta", "http://www.abrasf.org.br/nfse.xsd")]
+        [InlineData("NotaProdata", "GetMensagensRetorno", "ConsultarNfseRpsResposta", "http://www.abrasf.org.br/nfse.xsd")]
         [InlineData("NotaBhIss", "GetMensagensRetorno", "CancelarNfseResposta", "")]
         [InlineData("NotaBhIss", "GetMensagensRetorno", "ConsultarLoteRpsResposta", "")]
         [InlineData("NotaDbSeller", "GetMensagensRetorno", "ConsultarLoteRpsResposta", "urn:DBSeller")]
@@ -455,6 +455,7 @@ namespace MivorioPequenasEmpresasDocumento.Tests
 
         private const string Aceito = "<EnviarLoteRpsResposta><NumeroLote>5</NumeroLote><DataRecebimento>2024-03-15T09:00:00</DataRecebimento><Protocolo>PROT-5301</Protocolo></EnviarLoteRpsResposta>";
         private const string NotaDoLote = "<ConsultarLoteRpsResposta><ListaNfse><CompNfse><Nfse><InfNfse><Numero>7001</Numero></InfNfse></Nfse></CompNfse></ListaNfse></ConsultarLoteRpsResposta>";
+        private const string Abrasf = " xmlns=\"http://www.abrasf.org.br/nfse.xsd\"";
         private const string Repetido = "<EnviarLoteRpsResposta><ListaMensagemRetorno><MensagemRetorno><Codigo>E10</Codigo><Mensagem>RPS já informado</Mensagem>" +
             "<Correcao>Informe outro número</Correcao></MensagemRetorno></ListaMensagemRetorno></EnviarLoteRpsResposta>";
 
@@ -516,6 +517,26 @@ namespace MivorioPequenasEmpresasDocumento.Tests
                 Assert.Contains("PROT-5301", servico.Pedidos.Last().Value);
 
                 Assert.Equal(new[] { "E79", "E10" }, nfse.Transmitir(NFSeSchemasTests.Nota()).Mensagens.Keys);
+            }
+        }
+
+        /// <summary>
+        /// O Prodata lê as respostas no namespace do seu cabeçalho, o da ABRASF: o lote aceito dá ao chamador o
+        /// protocolo, com que o provedor consulta o lote, e a consulta do lote com erro, os seus códigos.
+        /// </summary>
+        [Fact]
+        public void O_Prodata_le_as_respostas_no_namespace_da_ABRASF()
+        {
+            var respostas = new Dictionary<string, Queue<string>> { ["Execute"] = new Queue<string>(new[] { "<EnviarLoteRpsResposta" + Abrasf + "><Protocolo>PROT-5301</Protocolo></EnviarLoteRpsResposta>",
+                "<ConsultarNfseRpsResposta" + Abrasf + ">" + Recusa + "</ConsultarNfseRpsResposta>" }) };
+
+            using (var servico = new Servico("http://gestaoluziania.com.br/", null, 0, respostas))
+            {
+                var retorno = new NFSE(MunicipioNFSe.SistemaProdata, CertificadoTeste.Certificado, Ambiente.Producao, new NFSEConfiguracao()).Transmitir(NFSeSchemasTests.Nota());
+
+                Assert.Equal("PROT-5301", retorno.Protocolo);
+                Assert.Contains("PROT-5301", servico.Pedidos.Last().Value);
+                Assert.Equal(new[] { "E79", "E10" }, retorno.Mensagens.Keys);
             }
         }
 

@@ -1,6 +1,7 @@
 // Layout classes and enums that the code of this namespace uses, with the members it uses.
 namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Prodata.Resources.Class
 {
+    [System.Xml.Serialization.XmlRoot(Namespace = "http://www.abrasf.org.br/nfse.xsd")]
     public partial class CancelarNfseEnvio
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Prodata.Resources.Class.tcPedidoCancelamento Pedido { get; set; }
@@ -8,21 +9,25 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Prodata.Resources
     public partial class CancelarNfseEnvioPedido
     {
     }
+    [System.Xml.Serialization.XmlRoot(Namespace = "http://www.abrasf.org.br/nfse.xsd")]
     public partial class CancelarNfseResposta
     {
         [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Prodata.Resources.Class.ListaMensagemRetorno))]
         public object[] Item { get; set; }
     }
+    [System.Xml.Serialization.XmlRoot(Namespace = "http://www.abrasf.org.br/nfse.xsd")]
     public partial class ConsultarLoteRpsEnvio
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Prodata.Resources.Class.tcIdentificacaoPrestador Prestador { get; set; }
         public string Protocolo { get; set; }
     }
+    [System.Xml.Serialization.XmlRoot(Namespace = "http://www.abrasf.org.br/nfse.xsd")]
     public partial class ConsultarNfseRpsResposta
     {
         [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Prodata.Resources.Class.ListaMensagemRetorno))]
         public object[] Item { get; set; }
     }
+    [System.Xml.Serialization.XmlRoot(Namespace = "http://www.abrasf.org.br/nfse.xsd")]
     public partial class EnviarLoteRpsEnvio
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Prodata.Resources.Class.tcLoteRps LoteRps { get; set; }
@@ -39,6 +44,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Prodata.Resources
     public partial class EnviarLoteRpsEnvioLoteRpsListaRps
     {
     }
+    [System.Xml.Serialization.XmlRoot(Namespace = "http://www.abrasf.org.br/nfse.xsd")]
     public partial class EnviarLoteRpsResposta
     {
         [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Prodata.Resources.Class.ListaMensagemRetorno))]
@@ -104,6 +110,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Prodata.Resources
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Prodata.Resources.Class.tcEndereco Endereco { get; set; }
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Prodata.Resources.Class.tcContato Contato { get; set; }
     }
+    [System.Xml.Serialization.XmlRoot("DeclaracaoPrestacaoServico", Namespace = "http://www.abrasf.org.br/nfse.xsd")]
     public partial class tcDeclaracaoPrestacaoServico
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Prodata.Resources.Class.tcInfDeclaracaoPrestacaoServico InfDeclaracaoPrestacaoServico { get; set; }
@@ -183,6 +190,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Prodata.Resources
         public string versao { get; set; }
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Prodata.Resources.Class.tcCpfCnpj CpfCnpj { get; set; }
     }
+    [System.Xml.Serialization.XmlRoot("Pedido", Namespace = "http://www.abrasf.org.br/nfse.xsd")]
     public partial class tcPedidoCancelamento
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Prodata.Resources.Class.tcInfPedidoCancelamento InfPedidoCancelamento { get; set; }
