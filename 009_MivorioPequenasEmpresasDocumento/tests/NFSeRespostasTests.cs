@@ -779,6 +779,22 @@ namespace MivorioPequenasEmpresasDocumento.Tests
             }
         }
 
+        /// <summary>O cancelamento do Tiplan chega ao serviço e é confirmado; o da nota já cancelada volta com o E79.</summary>
+        [Fact]
+        public void O_cancelamento_do_Tiplan_e_confirmado()
+        {
+            using (new ServicoLote("https://spe.macae.rj.gov.br/"))
+            {
+                var nfse = new NFSE(MunicipioNFSe.SistemaTiplan, CertificadoTeste.Certificado, Ambiente.Homologacao, new NFSEConfiguracao());
+                var cancelamento = new NFSECancelar { Prestador = NFSeSchemasTests.Nota().Prestador, Numero = "1" };
+
+                var retorno = nfse.Cancelar(cancelamento);
+
+                Assert.Empty(retorno.Mensagens);
+                Assert.StartsWith("Nota já cancelada", Assert.Contains("E79", nfse.Cancelar(cancelamento).Mensagens));
+            }
+        }
+
         /// <summary>
         /// O serviço de notas de Londrina e do SisNfe nesta máquina (o WSDL, por GET, dá os tipos que o
         /// provedor copia): GerarNota guarda o RPS e devolve o número da nota e a nota (os campos do RPS) ou,

@@ -119,7 +119,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Tiplan
                             InscricaoMunicipal = dados.Prestador.IM
                         },
                         CodigoCancelamento = 7,
-                        Id = "Cancelamento_7_NF" + NFSETransmitir.Numero,
+                        Id = "Cancelamento_7_NF" + dados.Numero,
                     }
                 }
             };
