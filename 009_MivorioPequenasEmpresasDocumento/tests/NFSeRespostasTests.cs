@@ -626,9 +626,6 @@ namespace MivorioPequenasEmpresasDocumento.Tests
                 ["ConsultarSituacaoLoteRpsV3"] = new Queue<string>(new[] { "<ConsultarSituacaoLoteRpsResposta><Situacao>4</Situacao></ConsultarSituacaoLoteRpsResposta>" }),
                 ["ConsultarLoteRpsV3"] = new Queue<string>(new[] { "<ConsultarLoteRpsResposta><ListaNfse /></ConsultarLoteRpsResposta>" })
             };
-            var schemas = new System.Xml.Schema.XmlSchemaSet { XmlResolver = null };
-            foreach (var nome in new[] { "Ginfes_tipos_v03", "Ginfes_servico_enviar_lote_rps_envio_v03", "Ginfes_servico_consultar_lote_rps_envio_v03", "Ginfes_servico_consultar_situacao_lote_rps_envio_v03", "Ginfes_xmldsig_core_schema20020212_v03" })
-                schemas.Add(null, System.Xml.XmlReader.Create(new System.IO.StringReader(NFSeSchemasTests.Schema(nome)), new System.Xml.XmlReaderSettings { DtdProcessing = System.Xml.DtdProcessing.Ignore }));
 
             using (var servico = new Servico("http://ginfes.teste/", "ServiceGinfesImplService", 2, respostas))
             {
@@ -640,9 +637,8 @@ namespace MivorioPequenasEmpresasDocumento.Tests
                 Assert.All(pedidos, pedido =>
                 {
                     Assert.NotEqual(0, CertificadoTeste.Conferir(pedido));
-                    pedido.Schemas = schemas;
-                    pedido.Validate(null);
-                    Assert.Equal(System.Xml.Schema.XmlSchemaValidity.Valid, pedido.DocumentElement.SchemaInfo.Validity);
+                    Assert.Equal(System.Xml.Schema.XmlSchemaValidity.Valid, NFSeSchemasTests.Validade(pedido, "Ginfes_tipos_v03", "Ginfes_servico_enviar_lote_rps_envio_v03",
+                        "Ginfes_servico_consultar_lote_rps_envio_v03", "Ginfes_servico_consultar_situacao_lote_rps_envio_v03", "Ginfes_xmldsig_core_schema20020212_v03"));
                 });
             }
         }

@@ -93,6 +93,16 @@ namespace MivorioPequenasEmpresasDocumento.Tests
 
         internal static string Schema(string nome) => (string)typeof(Resources).GetProperty(nome, BindingFlags.NonPublic | BindingFlags.Static).GetValue(null);
 
+        /// <summary>A validade do documento nos schemas embutidos dados (Valid só quando a raiz é declarada num deles e confere).</summary>
+        internal static XmlSchemaValidity Validade(System.Xml.XmlDocument documento, params string[] nomes)
+        {
+            documento.Schemas = new XmlSchemaSet { XmlResolver = null };
+            foreach (var nome in nomes)
+                documento.Schemas.Add(null, System.Xml.XmlReader.Create(new System.IO.StringReader(Schema(nome)), new System.Xml.XmlReaderSettings { DtdProcessing = System.Xml.DtdProcessing.Ignore }));
+            documento.Validate(null);
+            return documento.DocumentElement.SchemaInfo.Validity;
+        }
+
         [Theory]
         [InlineData("NotaAgili", "Agili_nfse")]
         [InlineData("NotaAbase", "anchieta_nfse")]
@@ -141,6 +151,21 @@ namespace MivorioPequenasEmpresasDocumento.Tests
             Assert.All(schemas, nome => Assert.NotNull(Schema(nome)));
 
             MontarEnvio(Provedor(provedor), Nota());
+        }
+
+        /// <summary>Porto Velho monta o lote no namespace do seu cabeçalho, o da ABRASF, onde o schema do Prodata que embute o confere, e as duas assinaturas conferem nele.</summary>
+        [Fact]
+        public void O_lote_de_Porto_Velho_vale_no_schema_do_Prodata()
+        {
+            const BindingFlags protegido = BindingFlags.NonPublic | BindingFlags.Instance;
+            var provedor = Provedor("NotaPortoVelho");
+            typeof(NotaEletronicaServico).GetProperty("NFSETransmitir", protegido).SetValue(provedor, Nota());
+
+            var parametros = (object[])typeof(NotaEletronicaServico).GetMethod("GetWebMethodParamsTransmitir", protegido).Invoke(provedor, null);
+
+            var lote = XmlUtils.GetXmlDocument((string)parametros[1]);
+            Assert.Equal(XmlSchemaValidity.Valid, Validade(lote, "Prodata_nfse", "Prodata_xmldsig_core_schema20020212"));
+            Assert.Equal(2, CertificadoTeste.Conferir(lote));
         }
 
         /// <summary>

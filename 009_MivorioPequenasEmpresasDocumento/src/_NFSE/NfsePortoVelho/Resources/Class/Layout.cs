@@ -1,6 +1,7 @@
 // Layout classes and enums that the code of this namespace uses, with the members it uses.
 namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfsePortoVelho.Resources.Class
 {
+    [System.Xml.Serialization.XmlRoot(Namespace = "http://www.abrasf.org.br/nfse.xsd")]
     public partial class CancelarNfseEnvio
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfsePortoVelho.Resources.Class.tcPedidoCancelamento Pedido { get; set; }
@@ -8,6 +9,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfsePortoVelho.Re
     public partial class CancelarNfseEnvioPedido
     {
     }
+    [System.Xml.Serialization.XmlRoot(Namespace = "http://www.abrasf.org.br/nfse.xsd")]
     public partial class ConsultarLoteRpsEnvio
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfsePortoVelho.Resources.Class.tcIdentificacaoPrestador Prestador { get; set; }
@@ -16,6 +18,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfsePortoVelho.Re
     public partial class ConsultarLoteRpsRespostaListaNfse
     {
     }
+    [System.Xml.Serialization.XmlRoot(Namespace = "http://www.abrasf.org.br/nfse.xsd")]
     public partial class EnviarLoteRpsEnvio
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfsePortoVelho.Resources.Class.tcLoteRps LoteRps { get; set; }
@@ -80,6 +83,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfsePortoVelho.Re
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfsePortoVelho.Resources.Class.tcEndereco Endereco { get; set; }
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfsePortoVelho.Resources.Class.tcContato Contato { get; set; }
     }
+    [System.Xml.Serialization.XmlRoot("DeclaracaoPrestacaoServico", Namespace = "http://www.abrasf.org.br/nfse.xsd")]
     public partial class tcDeclaracaoPrestacaoServico
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfsePortoVelho.Resources.Class.tcInfDeclaracaoPrestacaoServico InfDeclaracaoPrestacaoServico { get; set; }
@@ -163,6 +167,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfsePortoVelho.Re
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfsePortoVelho.Resources.Class.tcCpfCnpj CpfCnpj { get; set; }
         public int CodigoDistrito { get; set; }
     }
+    [System.Xml.Serialization.XmlRoot("Pedido", Namespace = "http://www.abrasf.org.br/nfse.xsd")]
     public partial class tcPedidoCancelamento
     {
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfsePortoVelho.Resources.Class.tcInfPedidoCancelamento InfPedidoCancelamento { get; set; }
