@@ -386,6 +386,7 @@ namespace MivorioPequenasEmpresasDocumento.Tests
         [InlineData(MunicipioNFSe.Itaituba, "http://itaituba.teste/", "recepcionarLoteRps")]
         [InlineData(MunicipioNFSe.Itaituba, "http://itaituba.teste/", "CancelarNfse")]
         [InlineData(MunicipioNFSe.JoaoPessoaPB, "https://nfsehomolog.joaopessoa.pb.gov.br:8443/", "RecepcionarLoteRps", typeof(Exception), "NfseWSService", 2)]
+        [InlineData(MunicipioNFSe.NatalRN, "https://wsnfsev1homologacao.natal.rn.gov.br:8443/", "RecepcionarLoteRps", null, "NFSEWS", 1, Repetido)]
         public void As_assinaturas_conferem_no_pedido_recebido(MunicipioNFSe municipio, string endereco, string operacao, Type excecao = null, string nome = "NFSEWS", int parametros = 1, string resposta = "")
         {
             using (var servico = new Servico(endereco, nome, parametros, new Dictionary<string, Queue<string>> { [operacao] = new Queue<string>(new[] { resposta }) }, municipio == MunicipioNFSe.FozDoIguacu))
@@ -537,6 +538,24 @@ namespace MivorioPequenasEmpresasDocumento.Tests
                 Assert.Equal("PROT-5301", retorno.Protocolo);
                 Assert.Contains("PROT-5301", servico.Pedidos.Last().Value);
                 Assert.Equal(new[] { "E79", "E10" }, retorno.Mensagens.Keys);
+            }
+        }
+
+        /// <summary>O segundo cancelamento da nota no Prodata volta ao chamador com o E79 da resposta.</summary>
+        [Fact]
+        public void O_segundo_cancelamento_do_Prodata_volta_com_o_E79()
+        {
+            var respostas = new Dictionary<string, Queue<string>> { ["Execute"] = new Queue<string>(new[] { "<CancelarNfseResposta" + Abrasf + "><RetCancelamento /></CancelarNfseResposta>",
+                "<CancelarNfseResposta" + Abrasf + ">" + Recusa + "</CancelarNfseResposta>" }) };
+
+            using (var servico = new Servico("http://gestaoluziania.com.br/", null, 0, respostas))
+            {
+                var nfse = new NFSE(MunicipioNFSe.SistemaProdata, CertificadoTeste.Certificado, Ambiente.Producao, new NFSEConfiguracao());
+                var cancelamento = new NFSECancelar { Prestador = NFSeSchemasTests.Nota().Prestador, Numero = "77" };
+
+                Assert.DoesNotContain("E79", nfse.Cancelar(cancelamento).Mensagens?.Keys ?? Enumerable.Empty<string>());
+                Assert.StartsWith("Nota já cancelada", Assert.Contains("E79", nfse.Cancelar(cancelamento).Mensagens));
+                Assert.Contains("CancelarNfseEnvio", servico.Pedidos.Last().Value);
             }
         }
 
@@ -772,6 +791,22 @@ namespace MivorioPequenasEmpresasDocumento.Tests
                 Assert.StartsWith("RPS já informado", Assert.Contains("E10", repetido.Mensagens));
                 Assert.Contains("InfPedidoCancelamento", cancelamento.Xml);
                 Assert.StartsWith("Nota já cancelada", Assert.Contains("E79", nfse.Cancelar(new NFSECancelar { Prestador = prestador, Numero = "1" }).Mensagens));
+            }
+        }
+
+        /// <summary>Natal consulta em homologação pelo protocolo: o lote aceito dá a nota em Xml, e o do RPS repetido, o E10.</summary>
+        [Fact]
+        public void Natal_consulta_o_lote_pelo_protocolo_em_homologacao()
+        {
+            using (new ServicoLote("https://wsnfsev1homologacao.natal.rn.gov.br:8443/"))
+            {
+                var nfse = new NFSE(MunicipioNFSe.NatalRN, CertificadoTeste.Certificado, Ambiente.Homologacao, new NFSEConfiguracao());
+                var prestador = NFSeSchemasTests.Nota().Prestador;
+                nfse.Transmitir(NFSeSchemasTests.Nota());
+                nfse.Transmitir(NFSeSchemasTests.Nota());
+
+                Assert.Contains("<Numero>1</Numero>", nfse.Consultar(new NFSEConsultar { Prestador = prestador, Protocolo = "PROT-1" }).Xml);
+                Assert.StartsWith("RPS já informado", Assert.Contains("E10", nfse.Consultar(new NFSEConsultar { Prestador = prestador, Protocolo = "PROT-2" }).Mensagens));
             }
         }
 

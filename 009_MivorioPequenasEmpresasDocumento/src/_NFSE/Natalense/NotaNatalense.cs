@@ -478,7 +478,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Natalense
                 {
                     // A string reply is parsed as it is, and any other reply is read through its
                     // outputXML.
-                    mensagens = GetMensagensRetorno(webMethodReturn is string ? webMethodReturn : ((WsNotaNatalenseProducao.output)webMethodReturn).outputXML);
+                    mensagens = GetMensagensRetorno(webMethodReturn is string ? webMethodReturn : webMethodReturn.outputXML);
                 }
 
                 return new NFSERetorno()

@@ -423,7 +423,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Prodata
                 {
                     Mensagens = GetMensagensRetorno(webMethodReturn),
                     Xml = webMethodReturn.ToString(),
-                    Protocolo = NFSETransmitir.Protocolo
+                    Protocolo = NFSETransmitir != null ? NFSETransmitir.Protocolo : ""
                 };
             }
             catch

@@ -150,8 +150,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Natalense.Resourc
     }
     public partial class tcIdentificacaoPrestador
     {
-        public dynamic Cnpj { get; set; }
-        public dynamic InscricaoMunicipal { get; set; }
+        public string Cnpj { get; set; }
+        public string InscricaoMunicipal { get; set; }
     }
     public partial class tcIdentificacaoRps
     {
