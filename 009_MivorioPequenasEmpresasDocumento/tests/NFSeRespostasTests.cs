@@ -553,7 +553,7 @@ namespace MivorioPequenasEmpresasDocumento.Tests
                 var nfse = new NFSE(MunicipioNFSe.SistemaProdata, CertificadoTeste.Certificado, Ambiente.Producao, new NFSEConfiguracao());
                 var cancelamento = new NFSECancelar { Prestador = NFSeSchemasTests.Nota().Prestador, Numero = "77" };
 
-                Assert.DoesNotContain("E79", nfse.Cancelar(cancelamento).Mensagens?.Keys ?? Enumerable.Empty<string>());
+                Assert.DoesNotContain("E79", nfse.Cancelar(cancelamento).Mensagens.Keys);
                 Assert.StartsWith("Nota já cancelada", Assert.Contains("E79", nfse.Cancelar(cancelamento).Mensagens));
                 Assert.Contains("CancelarNfseEnvio", servico.Pedidos.Last().Value);
             }
