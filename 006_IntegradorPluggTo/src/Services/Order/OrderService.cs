@@ -20,8 +20,8 @@ namespace IntegradorPluggTo.Services.Order
         internal readonly INotificationHandle _notification;
         internal readonly ITokenAuthenticationService _tokenService;
         /// <summary>
-        /// Results accumulate across pages and are never cleared, so a reused instance still holds
-        /// orders from earlier calls.
+        /// Results accumulate across pages and are replaced with a new list at the start of each
+        /// GetAllOrders call.
         /// </summary>
         public List<Result> _storageResults;
         /// <summary>
@@ -47,14 +47,15 @@ namespace IntegradorPluggTo.Services.Order
         public INotificationHandle GetAllOrders(string lastIdFound)
         {
             _notification.ClearNotification();
+            _storageResults = new List<Result>();
 
             var token = _tokenService.Integration();
             if (!_notification.ExistingFailure && ValidatingValues.ExistingValue(token))
             {
                 do
                 {
-                    // Once results exist, the cursor moves to the last stored order; with a list
-                    // left from a previous call, paging resumes there instead of at the given id.
+                    // Once results exist, the cursor moves to the last stored order; the first
+                    // page starts at the given id.
                     if (_storageResults.Count > 0) lastIdFound = _storageResults.Last().Order.Id;
                     // The cursor fragment ends with '&' so it can precede limit, e.g.
                     // "orders?next=123&limit=100".
