@@ -23,7 +23,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos
         /// <summary>
         /// Versao que compoe o Layout das tags
         /// </summary>
-        internal const string VERSAO_LAYOUT = "6.00";
+        internal const string VERSAO_LAYOUT = "3.10";
         #endregion
 
         public NFE(X509Certificate2 certificado, Ambiente ambiente, UnidadeFederativa unidadeFederativa)
@@ -43,7 +43,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos
             // cUF receives the integer value of da as text, so the enum values must equal the
             // codes the service expects.
             nfeCabecMsg.GetType().GetProperty("cUF").SetValue(nfeCabecMsg, ((Int32)da).ToString(), null);
-            // versaoDados carries VERSAO_LAYOUT "6.00". Changing the constant changes the header
+            // versaoDados carries VERSAO_LAYOUT "3.10". Changing the constant changes the header
             // of every NF-e request.
             nfeCabecMsg.GetType().GetProperty("versaoDados").SetValue(nfeCabecMsg, VERSAO_LAYOUT, null);
             webService.WebServiceInstance.GetType().GetProperty("nfeCabecMsgValue").SetValue(webService.WebServiceInstance, nfeCabecMsg, null);

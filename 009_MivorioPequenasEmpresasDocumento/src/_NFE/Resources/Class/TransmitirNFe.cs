@@ -28,7 +28,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFE.Resources.Class
 
             // Stores the transmitted XML under key 2; Add throws if key 2 already exists, so a
             // second successful call on the same instance fails.
-            nfeRetorno.Xmls.Add(2, new XmlTransmitirNFe(Ambiente, "6.00", nfeTransmitir, Certificado, da).GetXmlTransmitir().OuterXml);
+            nfeRetorno.Xmls.Add(2, new XmlTransmitirNFe(Ambiente, "3.10", nfeTransmitir, Certificado, da).GetXmlTransmitir().OuterXml);
 
             // The returned object is not used; any errors are expected to land in
             // nfeRetorno.Mensagens.

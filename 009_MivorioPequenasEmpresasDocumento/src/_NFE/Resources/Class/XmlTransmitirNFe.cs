@@ -105,7 +105,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFE.Resources.Class
             // that matches the one written on infNFe.
             return new TEnviNFe
             {
-                versao = "6.00",
+                versao = "3.10",
                 idLote = nfe.Identificacao.Numero.ToString(),
                 indSinc = TEnviNFeIndSinc.Item0,
                 NFe = GetNFe()
@@ -152,7 +152,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFE.Resources.Class
             // Retorna o infNfe.
             return new TNFeInfNFe
             {
-                versao = "6.00",
+                versao = "3.10",
                 Id = "NFe" + chaveAcesso,
                 ide = GetIdentificacao(nfe.Identificacao, chaveAcesso.Substring(chaveAcesso.Length - 1, 1)),
                 emit = GetEmitente(nfe.Emitente),
