@@ -52,7 +52,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Class {
         }
 
         private HttpWebRequest CreateWebRequest(string action) {
-            ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls | SecurityProtocolType.Tls11;
+            ServicePointManager.SecurityProtocol |= SecurityProtocolType.Tls | SecurityProtocolType.Tls11 | SecurityProtocolType.Tls12;
             var webRequest = (HttpWebRequest) WebRequest.Create(wsdl);
             webRequest.Headers.Add("SOAPAction", action);
             webRequest.ContentType = "application/soap+xml;charset=\"utf-8\"";
