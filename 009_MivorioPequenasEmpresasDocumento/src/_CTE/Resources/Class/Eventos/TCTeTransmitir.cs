@@ -1172,7 +1172,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.Ev
             ide.cMunFim = i.MunicipioFinal.Codigo.ToString();
             ide.xMunFim = i.MunicipioFinal.Nome;
             ide.UFFim = ReflectionUtils.GetEnumMemberWithMember<TUf>(i.MunicipioFinal.UF.ToString());
-            ide.retira = i.Retira ? TCTeInfCteIdeRetira.Item1 : TCTeInfCteIdeRetira.Item0;
+            ide.retira = i.Retira ? TCTeInfCteIdeRetira.Item0 : TCTeInfCteIdeRetira.Item1;
 
             // Any payer type other than Outros is written as toma 3. Only Outros carries full
             // payer details, and in that case OutrosTomador and its address must be set.

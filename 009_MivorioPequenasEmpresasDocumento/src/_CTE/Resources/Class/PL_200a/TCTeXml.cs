@@ -41,7 +41,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.PL
                 nCT = cteTransmitir.Identificacao.Numero.ToString(), 
                 dhEmi = cteTransmitir.Identificacao.Emissao.ToString("yyyy-MM-ddTHH:mm:ss"), 
                 tpImp = (TCTeInfCteIdeTpImp)(cteTransmitir.Identificacao.FormatoImpressao == 1 ? 0 : 1), 
-                tpAmb = (TAmb)(Ambiente == DocumentosEletronicos.Resources.Enums.Ambiente.Homologacao ? 0 : 1), 
+                tpAmb = (TAmb)(Ambiente == DocumentosEletronicos.Resources.Enums.Ambiente.Homologacao ? 1 : 0), 
                 tpCTe = (TFinCTe)cteTransmitir.Identificacao.TipoCTe, 
                 procEmi = TProcEmi.Item0, 
                 verProc = "MivorioEmpresarial", 
@@ -56,7 +56,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._CTE.Resources.Class.PL
                 cMunFim = cteTransmitir.Identificacao.MunicipioFinal.Codigo.ToString(), 
                 xMunFim = cteTransmitir.Identificacao.MunicipioFinal.Nome, 
                 UFFim = ReflectionUtils.GetEnumMemberWithMember<TUf>(cteTransmitir.Identificacao.MunicipioFinal.UF.ToString()), 
-                retira = (TCTeInfCteIdeRetira)(cteTransmitir.Identificacao.Retira?1:0)                                              
+                retira = (TCTeInfCteIdeRetira)(cteTransmitir.Identificacao.Retira?0:1)                                              
             };
 
             // Any payer other than Outros is sent as payer type 3 with no extra data.
