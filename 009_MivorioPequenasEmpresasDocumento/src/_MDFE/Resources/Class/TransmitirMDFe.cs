@@ -82,7 +82,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._MDFE.Resources.Class
             if (emitente.Endereco.Municipio.UF.ToString() != this.da.ToString()) mdfeRetorno.Mensagens.Add(String.Format("UF do Emitente diferente da UF Emissor: {0} / {1}", emitente.Endereco.Municipio.UF, this.da.ToString()));
             // Telephone is optional; only a non-blank value must have 7 to 12 characters.
             if (!String.IsNullOrWhiteSpace(emitente.Telefone)) if (emitente.Telefone.Length < 7 || emitente.Telefone.Length > 12) mdfeRetorno.Mensagens.Add("Número de Telefone do Emitente deve conter entre 7 e 12 caracteres. Fone: " + emitente.Telefone);
-            if (emitente.Email.Length > 60) mdfeRetorno.Mensagens.Add("E-mail do Emitente não pode ser maior que 60 caracteres. E-mail: " + emitente.Email);
+            if (emitente.Email != null && emitente.Email.Length > 60) mdfeRetorno.Mensagens.Add("E-mail do Emitente não pode ser maior que 60 caracteres. E-mail: " + emitente.Email);
         }
 
         /// <summary>
@@ -159,14 +159,14 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._MDFE.Resources.Class
         /// </summary>
         string GetReturnTransmission()
         {
-            // Key 0 holds the signed batch XML; infRec is read without a null check.
+            // Key 0 holds the signed batch XML; a missing infRec counts as a blank receipt.
             TRetEnviMDFe r = XmlUtils.Deserializar<TRetEnviMDFe>(this.webService.ExecuteMethod<XmlNode>("mdfeRecepcaoLote", mdfeRetorno.Xmls[0]).OuterXml);
             // A blank receipt number marks the batch as not accepted, and the message stops
             // Transmitir before the query.
-            if (String.IsNullOrWhiteSpace(r.infRec.nRec)) mdfeRetorno.Mensagens.Add("Arquivo não aceito.");
+            if (r.infRec == null || String.IsNullOrWhiteSpace(r.infRec.nRec)) mdfeRetorno.Mensagens.Add("Arquivo não aceito.");
             // Key 3 holds the reception reply, saved even when the batch was not accepted.
             mdfeRetorno.Xmls.Add(3, XmlUtils.SerializarToXmlDocument(r, true).DocumentElement);
-            return r.infRec.nRec;
+            return r.infRec == null ? null : r.infRec.nRec;
         }
 
         /// <summary>
