@@ -105,14 +105,14 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._MDFE.Resources.Class
             };
 
         /// <summary>
-        /// Close payload; dtEnc keeps the time part in the same format as dhEvento.
+        /// Close payload; dtEnc carries the date only, without a time part.
         /// </summary>
         private evEncMDFe GetMDFeEncerramento(MDFEEventoEncerrar mdfeEnce)
             => new evEncMDFe
             {
                 descEvento = evEncMDFeDescEvento.Encerramento,
                 nProt = mdfeEnce.Protocolo,
-                dtEnc = mdfeEnce.Encerramento.ToString("yyyy-MM-ddTHH:mm:ss"),
+                dtEnc = mdfeEnce.Encerramento.ToString("yyyy-MM-dd"),
                 cUF = (TCodUfIBGE)mdfeEnce.Uf,
                 cMun = mdfeEnce.MunicipioCodigo.ToString()
             };
