@@ -27,7 +27,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFE.Resources.Class
             {
                 tpAmb = (Ambiente == Ambiente.Producao ? TAmb.Item1 : TAmb.Item2),
                 cUF = ReflectionUtils.GetEnumMemberWithMember<TCodUfIBGE>((int)this.da),
-                versao = "2.00",
+                versao = "3.10",
                 xServ = TConsStatServXServ.STATUS
             };
 
