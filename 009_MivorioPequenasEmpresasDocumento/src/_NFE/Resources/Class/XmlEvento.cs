@@ -33,7 +33,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFE.Resources.Class
             // by that number.
             ie.cOrgao = ReflectionUtils.GetEnumMemberWithMember<TCOrgaoIBGE>((int)evento.Orgao);
             ie.tpAmb = base.Ambiente == Ambiente.Producao ? TAmb.Item1 : TAmb.Item2;
-            ie.dhEvento = evento.DataEvento.ToString("yyyy-MM-ddTHH:mm:ss");
+            ie.dhEvento = evento.DataEvento.ToString("yyyy-MM-ddTHH:mm:sszzz");
             ie.tpEvento = ReflectionUtils.GetEnumMemberWithMember<TEventoInfEventoTpEvento>((int)evento.TipoEvento);
             ie.nSeqEvento = evento.SequencialEvento.ToString();
             // An 11-character document is sent as CPF and any other length as CNPJ, so the value
