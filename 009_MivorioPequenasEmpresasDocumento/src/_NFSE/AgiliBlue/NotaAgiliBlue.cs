@@ -129,12 +129,12 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.AgiliBlue
             // in Xml instead, and any other item leaves the dictionary empty.
             if (itens is ListaMensagemRetorno)
             {
-                // Each code is a dictionary key, so two messages with the same code make Add
-                // throw; GetNFSERetorno then falls back to returning just the raw reply.
+                // Each code is a dictionary key, so messages sharing a code are joined under one
+                // key.
                 foreach (var mensagemRetorno in ((ListaMensagemRetorno)itens).MensagemRetorno.ToList())
-                    mensagensRetorno.Add(mensagemRetorno.Codigo, string.Format("{0}{2}Correção: {1}", mensagemRetorno.Mensagem, mensagemRetorno.Correcao, Environment.NewLine));
+                    mensagensRetorno[mensagemRetorno.Codigo] = (mensagensRetorno.TryGetValue(mensagemRetorno.Codigo, out var anterior) ? anterior + Environment.NewLine : "") + string.Format("{0}{2}Correção: {1}", mensagemRetorno.Mensagem, mensagemRetorno.Correcao, Environment.NewLine);
             }
-            else if ((itens is ConsultarLoteRpsResposta) || (itens is CancelarNfseResposta))
+            else
                 Xml = webMethodReturn.ToString();
 
             return mensagensRetorno;
