@@ -73,7 +73,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.BhIss
 
         private string GetXmlConsultarSituacaoLoteRpsEnvio(string protocolo)
         {
-            return GetXml(new ConsultarLoteRpsEnvio
+            return GetXml(new ConsultarSituacaoLoteRpsEnvio
             {
                 Protocolo = protocolo,
                 Prestador = new tcIdentificacaoPrestador
@@ -228,7 +228,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.BhIss
                         : NFSETransmitir.Prestador.CodigoMunicipio,
                 CodigoTributacaoMunicipio = NFSETransmitir.Servico.CodigoTributacaoMunicipio,
                 CodigoCnae = NFSETransmitir.Servico.CodigoCnae,
-                Discriminacao = UtilitariosTexto.removeCaracteresEspeciais(NFSETransmitir.Servico.Discriminacao).Replace(" ", ""),
+                Discriminacao = UtilitariosTexto.removeCaracteresEspeciais(NFSETransmitir.Servico.Discriminacao),
                 ItemListaServico = NFSETransmitir.Servico.ItemListaServico,
                 Valores = new tcValores
                 {
@@ -258,9 +258,9 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.BhIss
                         ((ListaMensagemRetorno)itens).MensagemRetorno
                          .ToList())
                 {
-                    dictionary.Add(mensagemRetorno.Codigo,
+                    dictionary[mensagemRetorno.Codigo] = (dictionary.TryGetValue(mensagemRetorno.Codigo, out var anterior) ? anterior + "\r\n" : "") +
                                    string.Format("{0}\r\nCorreção: {1}", mensagemRetorno.Mensagem,
-                                                 mensagemRetorno.Correcao));
+                                                 mensagemRetorno.Correcao);
                 }
             }
             else if (itens is ListaMensagemRetornoLote)
@@ -270,8 +270,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.BhIss
                         ((ListaMensagemRetornoLote)itens).MensagemRetorno
                          .ToList())
                 {
-                    dictionary.Add(mensagemRetorno.Codigo,
-                                   mensagemRetorno.Mensagem);
+                    dictionary[mensagemRetorno.Codigo] = (dictionary.TryGetValue(mensagemRetorno.Codigo, out var anterior) ? anterior + "\r\n" : "") +
+                                   mensagemRetorno.Mensagem;
                 }
             }
             else if (itens is ConsultarLoteRpsRespostaListaNfse ||
@@ -373,7 +373,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.BhIss
         {
             try
             {
-                GetProtocolo(webMethodReturn);
+                if (NFSETransmitir != null && webMethodReturn.ToString().Contains("EnviarLoteRpsResposta"))
+                    GetProtocolo(webMethodReturn);
                 return new NFSERetorno
                 {
                     Mensagens = GetMensagensRetorno(webMethodReturn),

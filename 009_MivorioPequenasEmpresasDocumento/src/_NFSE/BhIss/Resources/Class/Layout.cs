@@ -28,6 +28,11 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.BhIss.Resources.C
     public partial class ConsultarLoteRpsRespostaListaNfse
     {
     }
+    public partial class ConsultarSituacaoLoteRpsEnvio
+    {
+        public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.BhIss.Resources.Class.tcIdentificacaoPrestador Prestador { get; set; }
+        public string Protocolo { get; set; }
+    }
     public partial class ConsultarSituacaoLoteRpsResposta
     {
         [System.Xml.Serialization.XmlElement("NumeroLote", typeof(string))]
