@@ -103,9 +103,13 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Coplan
                         streamWriter.Write(xmlEnvio.ToString());
                     }
                 }
-                Stream stream = request.GetResponse().GetResponseStream();
-
-                string xmlRetorno = new StreamReader(stream).ReadToEnd();
+                string xmlRetorno;
+                using (var response = request.GetResponse())
+                using (Stream stream = response.GetResponseStream())
+                using (var reader = new StreamReader(stream))
+                {
+                    xmlRetorno = reader.ReadToEnd();
+                }
                 XmlDocument doc = new XmlDocument();
                 doc.LoadXml(xmlRetorno);
 
@@ -171,12 +175,11 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Coplan
             var dic = new Dictionary<string, string>();
 
             // Every MensagemRetorno element, at any depth, becomes an entry keyed by Codigo. A
-            // repeated Codigo makes Add throw, and GetNFSERetorno then falls back to returning
-            // only the raw XML.
+            // repeated Codigo joins its text to the one already stored under that code.
             var mensagensRetornoXml = XDocumentUtils.ToXDocument(webMethodReturn).Root.XPathSelectElements(XDocumentUtils.ToXPathElement("MensagemRetorno", true));
 
             foreach (var mensagemRetornoXml in mensagensRetornoXml)
-                dic.Add(XDocumentUtils.GetNodeValue(mensagemRetornoXml, XDocumentUtils.ToXPathElement("Codigo", false)),
+                AdicionarMensagem(dic, XDocumentUtils.GetNodeValue(mensagemRetornoXml, XDocumentUtils.ToXPathElement("Codigo", false)),
                         XDocumentUtils.GetNodeValue(mensagemRetornoXml, XDocumentUtils.ToXPathElement("Mensagem", false)) + XDocumentUtils.GetNodeValue(mensagemRetornoXml, XDocumentUtils.ToXPathElement("Correcao", false), value => "\r\nCorreção: " + value));
 
             // When there are no messages, the raw reply replaces Xml so the caller still sees what
@@ -184,6 +187,11 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Coplan
             if (!dic.Any()) Xml = webMethodReturn.ToString();
 
             return dic;
+        }
+
+        private static void AdicionarMensagem(Dictionary<string, string> mensagens, string codigo, string mensagem)
+        {
+            mensagens[codigo] = mensagens.TryGetValue(codigo, out var anterior) ? anterior + "\r\n" + mensagem : mensagem;
         }
 
         private tcIdentificacaoPrestador GetPrestador()
