@@ -73,11 +73,11 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.DSFNET
 							"<Cabecalho><CodCidade>" + dados.Prestador.CodigoSiafi + "</CodCidade><CPFCNPJRemetente>" + dados.Prestador.CPFCNPJ + "</CPFCNPJRemetente><transacao>true</transacao><Versao>1</Versao></Cabecalho>" +
 							"<Lote Id=\"" + xmlLote + "\">" +
 							"<Nota Id=\"nota" + dados.Numero + "\"><InscricaoMunicipalPrestador>" + dados.Prestador.IM + "</InscricaoMunicipalPrestador><NumeroNota>" + dados.Numero + "</NumeroNota><CodigoVerificacao>" + dados.CodigoVerificacao + "</CodigoVerificacao>" +
-							"<MotivoCancelamento>" + dados.MotivoCancelamento + "</MotivoCancelamento>" +
+							"<MotivoCancelamento>" + System.Security.SecurityElement.Escape(dados.MotivoCancelamento) + "</MotivoCancelamento>" +
 							"</Nota></Lote></ns1:ReqCancelamentoNFSe>";
 
 			// The signature covers the document as built, including MotivoCancelamento. The reason
-			// text is concatenated without escaping, so any change to it changes what is signed.
+			// text is escaped before concatenation, so any change to it changes what is signed.
 			return xml.Replace("</ns1:ReqCancelamentoNFSe>", XmlUtils.GetSignature(XmlUtils.GetXmlDocument(xml), xmlLote, Certificado) + "</ns1:ReqCancelamentoNFSe>");
 		}
 
@@ -191,7 +191,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.DSFNET
 				dtFim = dataEmissao,
 				QtdRPS = "1",
 				ValorTotalServicos = NFSETransmitir.Servico.ValorServico,
-				ValorTotalDeducoes = (NFSETransmitir.Servico.ValorServico - NFSETransmitir.Servico.ValorLiquidoNfse),
+				ValorTotalDeducoes = NFSETransmitir.Servico.ValorDeducoes,
 				Versao = 1,
 				MetodoEnvio = tpMetodoEnvio.WS
 			};
@@ -317,9 +317,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.DSFNET
 		}
 
 		/// <summary>
-		/// Errors and alerts are keyed by code. A repeated code makes Add throw, and
-		/// GetNFSERetorno's catch then returns only the concatenated XML. A response containing
-		/// "error" but neither tag is stored whole under an empty key.
+		/// Errors and alerts are keyed by code; texts sharing a code are joined under one key.
+		/// A response containing "error" but neither tag is stored whole under an empty key.
 		/// </summary>
 		private Dictionary<string, string> GetMensagensRetorno(object webMethodReturn)
 		{
@@ -337,9 +336,9 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.DSFNET
 					// Assumes both lists are non-null here: if only one was parsed, iterating the
 					// other throws, which is also caught in GetNFSERetorno.
 					foreach (var erro in erros.Erro)
-						mensagens.Add(erro.Codigo.ToString(), erro.Descricao);
+						mensagens[erro.Codigo.ToString()] = (mensagens.TryGetValue(erro.Codigo.ToString(), out var anterior) ? anterior + "\r\n" : "") + erro.Descricao;
 					foreach (var erro in alertas.Erro)
-						mensagens.Add(erro.Codigo.ToString(), erro.Descricao);
+						mensagens[erro.Codigo.ToString()] = (mensagens.TryGetValue(erro.Codigo.ToString(), out var anterior) ? anterior + "\r\n" : "") + erro.Descricao;
 				}
 			}
 			else if (webMethodReturn.ToString().Contains("error"))
