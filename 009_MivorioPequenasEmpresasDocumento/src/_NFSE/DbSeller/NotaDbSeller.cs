@@ -276,7 +276,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.DbSeller
             if (itens is ListaMensagemRetorno)
             {
                 foreach (var listaItens in ((ListaMensagemRetorno)itens).MensagemRetorno.ToList())
-                    mensagemRetorno.Add(
+                    AdicionarMensagem(mensagemRetorno,
                         listaItens.Codigo,
                         string.Format("{0}{2}Correção: {1}", 
                             listaItens.Mensagem,
@@ -288,7 +288,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.DbSeller
             else if (itens is CancelarNfseResposta)
             {
                 foreach (var listaItens in ((CancelarNfseResposta)itens).ListaMensagemRetorno.MensagemRetorno)
-                    mensagemRetorno.Add(
+                    AdicionarMensagem(mensagemRetorno,
                         listaItens.Codigo,
                         string.Format("{0}{2}Correção: {1}",
                             listaItens.Mensagem,
@@ -299,6 +299,11 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.DbSeller
             else if (itens is ConsultarLoteRpsRespostaListaNfse || itens is tcCancelamentoNfse) Xml = webMethodReturn.ToString();
 
             return mensagemRetorno;
+        }
+
+        private static void AdicionarMensagem(Dictionary<string, string> mensagens, string codigo, string texto)
+        {
+            mensagens[codigo] = mensagens.TryGetValue(codigo, out var atual) ? atual + Environment.NewLine + texto : texto;
         }
 
         /// <param name="xmlWebMethodReturn">Xml de retorno da solicitação</param>
@@ -342,12 +347,12 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.DbSeller
         {
             try
             {
-                // Once a protocol exists, no messages are extracted and the raw reply itself
-                // becomes Xml. Without a protocol, messages are parsed and Xml holds whatever
+                // Messages are always parsed. Once a protocol exists, the raw reply itself
+                // becomes Xml. Without a protocol, Xml holds whatever
                 // GetMensagensRetorno or the XML builders last stored.
                 return new NFSERetorno
                 {
-                    Mensagens = string.IsNullOrEmpty(NFSETransmitir?.Protocolo) ? GetMensagensRetorno(webMethodReturn) : new Dictionary<string, string>(),
+                    Mensagens = GetMensagensRetorno(webMethodReturn),
                     Protocolo = NFSETransmitir != null ? NFSETransmitir.Protocolo : "",
                     Xml = string.IsNullOrEmpty(NFSETransmitir?.Protocolo) ? Xml : webMethodReturn.ToString()
                 };
