@@ -23,7 +23,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Deiss
 
         /// <summary>
         /// Issue and cancel calls send this header as their first argument. The query built in
-        /// GetWebMethodParamsConsultar sends only the request body.
+        /// GetWebMethodParamsConsultar sends it before the request body as well.
         /// </summary>
         private string GetCabecalho()
         {
@@ -428,7 +428,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Deiss
 
         protected override object[] GetWebMethodParamsConsultar(NFSEConsultar dados)
         {
-            return new object[] { GetConsultarNfseRpsEnvio(dados) };
+            return new object[] { GetCabecalho(), GetConsultarNfseRpsEnvio(dados) };
         }
 
         protected override object[] GetWebMethodParamsTransmitir()
