@@ -221,9 +221,13 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Digifred
             //Se possuir mensagens de alerta ou erro, exibirá apenas os detalhes referente às mesmas.
             if (itensRetorno != null && itensRetorno.Mensagens.Count > 0) {
                 foreach (MensagemRetorno m in itensRetorno.Mensagens) {
-                    // Codes become dictionary keys, so two messages with the same code make Add
-                    // throw; GetNFSERetorno then falls back to a result holding only the raw XML.
-                    result.Add(m.Codigo, string.Format("{0}{2}Correção: {1}", m.Mensagem, m.Correcao, Environment.NewLine));
+                    // Codes become dictionary keys, so messages sharing a code are joined under one
+                    // key.
+                    var texto = string.Format("{0}{2}Correção: {1}", m.Mensagem, m.Correcao, Environment.NewLine);
+                    if (result.ContainsKey(m.Codigo))
+                        result[m.Codigo] += Environment.NewLine + texto;
+                    else
+                        result.Add(m.Codigo, texto);
                 }
             }
             else if (itens is ConsultarLoteRpsResposta || itens is tcCancelamentoNfse) {
