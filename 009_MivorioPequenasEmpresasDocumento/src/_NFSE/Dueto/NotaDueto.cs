@@ -304,8 +304,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Dueto
         /// <summary>
         /// Maps each return code to its readable text. A dictionary passed in is returned
         /// unchanged, so callers may pass the result of an earlier call. A reply with no
-        /// "MensagemRetorno" gives an empty map. Dictionary.Add throws if the same code appears
-        /// twice.
+        /// "MensagemRetorno" gives an empty map. A code that appears twice gets both texts.
         /// </summary>
         private Dictionary<String, String> GetMensagensRetorno(Object webMethodReturn)
         {
@@ -334,7 +333,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Dueto
                 // labels the correction on a new line.
                 if (webMethodReturn.ToString().Contains("ConsultarLoteRpsResposta"))
                     foreach (var msgRetorno in listaMensagens)
-                        retorno.Add(XDocumentUtils.GetNodeValue(msgRetorno,
+                        AdicionarMensagem(retorno, XDocumentUtils.GetNodeValue(msgRetorno,
                                                                     XDocumentUtils.ToXPathElement("Codigo")),
                                         XDocumentUtils.GetNodeValue(msgRetorno,
                                                                     XDocumentUtils.ToXPathElement("Mensagem")) +
@@ -342,7 +341,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Dueto
                                                                     XDocumentUtils.ToXPathElement("Correcao")));
                 else if (webMethodReturn.ToString().Contains("CancelarNfseResposta"))
                     foreach (var msgRetorno in listaMensagens)
-                        retorno.Add(XDocumentUtils.GetNodeValue(msgRetorno,
+                        AdicionarMensagem(retorno, XDocumentUtils.GetNodeValue(msgRetorno,
                                                                     XDocumentUtils.ToXPathElement("Codigo")),
                                         XDocumentUtils.GetNodeValue(msgRetorno,
                                                                     XDocumentUtils.ToXPathElement("Codigo")) == "E79"
@@ -353,7 +352,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Dueto
                                                                     XDocumentUtils.ToXPathElement("Correcao")));
                 else
                     foreach (var msgRetorno in listaMensagens)
-                        retorno.Add(XDocumentUtils.GetNodeValue(msgRetorno,
+                        AdicionarMensagem(retorno, XDocumentUtils.GetNodeValue(msgRetorno,
                                                                 XDocumentUtils.ToXPathElement("Codigo")),
                                     XDocumentUtils.GetNodeValue(msgRetorno,
                                                                 XDocumentUtils.ToXPathElement("Mensagem")) +
@@ -363,6 +362,11 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Dueto
             }
 
             return retorno;
+        }
+
+        private static void AdicionarMensagem(Dictionary<String, String> mensagens, String codigo, String mensagem)
+        {
+            mensagens[codigo] = mensagens.TryGetValue(codigo, out var anterior) ? anterior + "\r\n" + mensagem : mensagem;
         }
 
         #region Protected
@@ -455,8 +459,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Dueto
                     Protocolo = NFSETransmitir != null ? NFSETransmitir.Protocolo : "",
                     Xml = this.Xml,
                     XmlConsulta =
-                        !(!String.IsNullOrEmpty(Xml) && CurrentOperation != Operation.Consultar ||
-                        GetMensagensRetorno(webMethodReturn).Count > 0)
+                        (String.IsNullOrEmpty(Xml) || CurrentOperation == Operation.Consultar ||
+                        !(webMethodReturn is Dictionary<String, String>) && GetMensagensRetorno(webMethodReturn).Count > 0)
                             ? webMethodReturn.ToString()
                             : Xml
                 };
