@@ -270,14 +270,15 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.FeiraDeSantana
 
             // The reply kind is picked by a plain substring test on the whole text, so a reply
             // whose content mentions one of these element names is routed to that branch. Codes
-            // become dictionary keys, so two messages with the same Codigo make Add throw.
+            // become dictionary keys; two messages with the same Codigo have their texts joined
+            // under one key.
             if (webMethodReturn.ToString().Contains("ConsultarLoteRpsResposta"))
             {
                 // Only the batch query keeps the raw reply as Xml, so GetNFSERetorno returns the
                 // issued invoice data for this operation.
                 Xml = webMethodReturn.ToString();
                 foreach (var msg in mensagensRetornoXml)
-                    mensagensRetorno.Add(
+                    AdicionarMensagem(mensagensRetorno,
                         XDocumentUtils.GetNodeValue(msg,
                                                     XDocumentUtils.ToXPathElement("Codigo", false)),
                         XDocumentUtils.GetNodeValue(msg,
@@ -288,7 +289,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.FeiraDeSantana
             else if (webMethodReturn.ToString().Contains("CancelarNfseResposta"))
             {
                 foreach (var msg in mensagensRetornoXml)
-                    mensagensRetorno.Add(
+                    AdicionarMensagem(mensagensRetorno,
                         XDocumentUtils.GetNodeValue(msg,
                                                     XDocumentUtils.ToXPathElement("Codigo", false)),
                         XDocumentUtils.GetNodeValue(msg,
@@ -309,7 +310,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.FeiraDeSantana
             else
             {
                 foreach (var msg in mensagensRetornoXml)
-                    mensagensRetorno.Add(
+                    AdicionarMensagem(mensagensRetorno,
                         XDocumentUtils.GetNodeValue(msg,
                                                     XDocumentUtils.ToXPathElement("Codigo", false)),
                         XDocumentUtils.GetNodeValue(msg,
@@ -319,6 +320,14 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.FeiraDeSantana
                                                     value => "\r\nCorreção: " + value));
             }
             return mensagensRetorno;
+        }
+
+        private static void AdicionarMensagem(Dictionary<string, string> mensagens, string codigo, string mensagem)
+        {
+            string existente;
+            mensagens[codigo] = mensagens.TryGetValue(codigo, out existente)
+                                    ? existente + "\r\n" + mensagem
+                                    : mensagem;
         }
 
         protected override void InitializeParameters()
