@@ -37,8 +37,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.FlyNota
         #region envio
 
         /// <summary>
-        /// Builds the signed lot XML. Both signatures are computed from the same parsed document
-        /// taken before either one is inserted, so each covers only the unsigned content. The
+        /// Builds the signed lot XML. The InfRps signature is computed first, and the lot signature
+        /// is computed from the document parsed again after that insertion, so it covers it. The
         /// InfRps signature goes right after its closing tag and the lot signature right after
         /// &lt;/LoteRps&gt;, as siblings of the signed elements.
         /// </summary>
@@ -60,7 +60,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.FlyNota
             // list holds a single RPS.
             retorno = retorno.Replace("</InfRps>", "</InfRps>" + signatureValueInfRps);
 
-            var signatureValueLote = XmlUtils.GetSignature(xmlDoc, enviarLoteRpsEnvio.LoteRps.Id, Certificado);
+            var signatureValueLote = XmlUtils.GetSignature(XmlUtils.GetXmlDocument(retorno), enviarLoteRpsEnvio.LoteRps.Id, Certificado);
             retorno = retorno.Replace("</LoteRps>", "</LoteRps>" + signatureValueLote);
 
             return retorno;
@@ -390,8 +390,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.FlyNota
 
         /// <summary>
         /// Maps each MensagemRetorno code to its message, adding the correction text on a new line
-        /// when one is present. Dictionary.Add throws on a repeated code. GetNFSERetorno catches
-        /// that and falls back to the raw XML.
+        /// when one is present. A repeated code joins its text to the one already stored.
         /// </summary>
         private Dictionary<string, string> GetMensagensRetorno(object webMethodReturn)
         {
@@ -402,7 +401,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.FlyNota
                                              .XPathSelectElements(XDocumentUtils.ToXPathElement("MensagemRetorno", true));
 
             foreach (var element in retornoErros)
-                mensagens.Add(element.GetNodeValue(XDocumentUtils.ToXPathElement("Codigo"), null, false),
+                AdicionarMensagem(mensagens, element.GetNodeValue(XDocumentUtils.ToXPathElement("Codigo"), null, false),
                               element.GetNodeValue(XDocumentUtils.ToXPathElement("Mensagem"), null, false) +
                               element.GetNodeValue(XDocumentUtils.ToXPathElement("Correcao"),
                                                    value => ("\r\nCorreção: " + value), false));
@@ -413,6 +412,11 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.FlyNota
                 Xml = webMethodReturn.ToString();
 
             return mensagens;
+        }
+
+        private static void AdicionarMensagem(Dictionary<string, string> mensagens, string codigo, string mensagem)
+        {
+            mensagens[codigo] = mensagens.TryGetValue(codigo, out var anterior) ? anterior + "\r\n" + mensagem : mensagem;
         }
 
         #endregion Métodos GET
