@@ -162,20 +162,19 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Gaspar
                     XmlUtils.Deserializar<ConsultarSituacaoLoteRpsResposta>(
                         GetWebServiceConsulta().ExecuteMethod<string>("consultarSituacaoLoteRps", GetXmlConsultarSituacaoLoteRpsEnvio(protocolo))), buscando == 0 ? 0 : 5000);
             }
-            while (resposta != null && resposta.Items.Length > 0 && int.Parse(resposta.Items[1].ToString()) < 3 && buscando < 10);
+            while (resposta != null && resposta.Items.Length > 1 && int.Parse(resposta.Items[1].ToString()) < 3 && buscando < 10);
         }
         private Dictionary<string, string> GetMensagensRetorno(object webMethodReturn)
         {
             var mensagens = new Dictionary<string, string>();
 
             // Each MensagemRetorno becomes one entry keyed by Codigo. Entries with an empty
-            // Mensagem are skipped. Dictionary.Add throws on a repeated code, and GetNFSERetorno
-            // then falls back to returning only the raw XML.
+            // Mensagem are skipped. A repeated code joins its text to the one already stored.
             var mensagemErros = XDocumentUtils.ToXDocument(webMethodReturn).Root.XPathSelectElements(XDocumentUtils.ToXPathElement("MensagemRetorno", true));
 
             foreach (var erro in mensagemErros)
                 if (XDocumentUtils.GetNodeValue(erro, XDocumentUtils.ToXPathElement("Mensagem", false)) != "")
-                    mensagens.Add(XDocumentUtils.GetNodeValue(erro, XDocumentUtils.ToXPathElement("Codigo", false)),
+                    AdicionarMensagem(mensagens, XDocumentUtils.GetNodeValue(erro, XDocumentUtils.ToXPathElement("Codigo", false)),
                         XDocumentUtils.GetNodeValue(erro, XDocumentUtils.ToXPathElement("Mensagem", false)) + 
                         XDocumentUtils.GetNodeValue(erro, XDocumentUtils.ToXPathElement("Correcao", false), value => "\r\nCorreção: " + value));
 
@@ -189,6 +188,11 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Gaspar
             }
 
             return mensagens;
+        }
+
+        private static void AdicionarMensagem(Dictionary<string, string> mensagens, string codigo, string mensagem)
+        {
+            mensagens[codigo] = mensagens.TryGetValue(codigo, out var anterior) ? anterior + "\r\n" + mensagem : mensagem;
         }
         private tcRps[] GetListaRps()
         {
