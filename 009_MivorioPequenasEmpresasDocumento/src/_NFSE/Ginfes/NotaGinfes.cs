@@ -285,11 +285,11 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Ginfes
 
 			foreach (var mensagemRetornoElemento in mensagensRetornoElementos)
 			{
-				// Dictionary.Add throws on a repeated Codigo; GetNFSERetorno then catches it and
-				// returns only the raw XML.
-				mensagensRetorno.Add(mensagemRetornoElemento.GetNodeValue("Codigo".ToXPathElement(false)),
-						mensagemRetornoElemento.GetNodeValue("Mensagem".ToXPathElement(false)) +
-						mensagemRetornoElemento.GetNodeValue("Correcao".ToXPathElement(false), value => $"\r\nCorreção: {value}"));
+				// A repeated Codigo appends its message to the one already stored under that code.
+				var codigo = mensagemRetornoElemento.GetNodeValue("Codigo".ToXPathElement(false));
+				var mensagem = mensagemRetornoElemento.GetNodeValue("Mensagem".ToXPathElement(false)) +
+						mensagemRetornoElemento.GetNodeValue("Correcao".ToXPathElement(false), value => $"\r\nCorreção: {value}");
+				mensagensRetorno[codigo] = mensagensRetorno.TryGetValue(codigo, out var anterior) ? anterior + "\r\n" + mensagem : mensagem;
 			}
 
 			// With no messages, the raw reply replaces the built request XML, so a successful
