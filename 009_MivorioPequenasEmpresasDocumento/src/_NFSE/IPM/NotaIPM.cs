@@ -121,7 +121,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IPM
         {
             var listaNfseNfseLista = new ListaNfseNfseLista
             {
-                codigo_item_lista_servico = NFSETransmitir.Servico.ItemListaServico.GetNumber(),
+                codigo_item_lista_servico = item.ItemListaServico.GetNumber(),
                 descritivo = item.Discriminacao,
                 aliquota_item_lista_servico = item.Aliquota.ToString(),
                 situacao_tributaria = ((int)NFSETransmitir.Servico.TipoTributacao).ToString(),
