@@ -278,7 +278,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IPM
             }
             catch (Exception)
             {
-                return new NFSERetorno() { Xml = webMethodReturn.ToString() };
+                return new NFSERetorno() { Mensagens = new Dictionary<string, string>() { { "", webMethodReturn.ToString() } }, Xml = webMethodReturn.ToString() };
             }
         }
         #endregion

@@ -345,6 +345,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IPM
             {
                 return new NFSERetorno()
                 {
+                    Mensagens = new Dictionary<string, string>() { { "", webMethodReturn.ToString() } },
                     Xml = webMethodReturn.ToString()
                 };
             }
