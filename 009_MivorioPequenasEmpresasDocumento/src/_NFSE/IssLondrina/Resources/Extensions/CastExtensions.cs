@@ -18,7 +18,18 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IssLondrina.Resou
             }
             else
             {
-                // For array types, an array of length 1 of the element type is created, found by
+                if (remoteParameterType.IsArray && localObject is Array localArray)
+                {
+                    var elementType = remoteParameterType.GetElementType();
+                    var remoteArray = Array.CreateInstance(elementType, localArray.Length);
+                    for (int i = 0; i < localArray.Length; i++)
+                    {
+                        remoteArray.SetValue(Cast(localArray.GetValue(i), elementType), i);
+                    }
+                    return remoteArray;
+                }
+
+                // For other array types, an array of length 1 of the element type is created, found by
                 // removing "[]" from the full name.
                 var remoteParameter = remoteParameterType.Name.Contains("[]") ? Array.CreateInstance(remoteParameterType.Assembly.GetType(remoteParameterType.FullName.Substring(0, remoteParameterType.FullName.IndexOf("[]"))), 1) : Activator.CreateInstance(remoteParameterType);
 
