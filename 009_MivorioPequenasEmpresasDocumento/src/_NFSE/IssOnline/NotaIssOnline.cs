@@ -159,9 +159,9 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.IssOnline
                     .Select(x => x.Parcelas.Select(y => y.DataVencimento).FirstOrDefault()).FirstOrDefault().ToString("dd/MM/yyyy");
             if(this.NFSETransmitir.Prestador.CodigoMunicipio != 3502804)
             {
-				// "01/01/2000" is treated as "no due date", and the emission date is sent instead.
+				// "01/01/2000" or a missing due date is treated as "no due date", and the emission date is sent instead.
 				// For municipality 3502804, DATAVENCIMENTO is never set.
-				if (valorCondicaoPagamento != "01/01/2000")
+				if (valorCondicaoPagamento != "01/01/2000" && valorCondicaoPagamento != System.DateTime.MinValue.ToString("dd/MM/yyyy"))
 					notas.NOTA[0].DATAVENCIMENTO = NFSETransmitir.Servico.CondicaoPagamentoList.Select(x => x.Parcelas.Select(y => y.DataVencimento).FirstOrDefault()).FirstOrDefault().ToString("dd/MM/yyyy");
                 else notas.NOTA[0].DATAVENCIMENTO = this.NFSETransmitir.DataEmissao.ToString("dd/MM/yyyy");
 			}
