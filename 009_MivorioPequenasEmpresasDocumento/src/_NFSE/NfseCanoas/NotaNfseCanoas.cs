@@ -68,7 +68,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseCanoas
             // The signed XML is escaped here rather than embedded as markup because it travels as
             // the text content of Nfsedadosmsg or Nfsecabecmsg inside the SOAP body. Escaping
             // twice would corrupt the payload, so callers pass raw XML exactly once.
-            xml = xml.Replace("<", "&lt;").Replace(">", "&gt;");
+            xml = xml.Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;");
             return xml;
         }
 
