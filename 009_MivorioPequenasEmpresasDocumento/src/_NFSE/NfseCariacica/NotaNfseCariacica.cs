@@ -228,10 +228,11 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseCariacica
 					Xml = Xml
 				};
             }
-            catch
+            catch (Exception ex)
             {
                 return new NFSERetorno
                 {
+                    Mensagens = new Dictionary<string, string> { { 1.ToString(), ex.Message } },
                     Xml = Xml
                 };
             }
