@@ -157,8 +157,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseCaxias
         }
 
         /// <summary>
-        /// dados.CodigoVerificacao is sent as the access key, and the cancellation reason is always
-        /// "1".
+        /// The lot number is taken from dados.Numero and the CNPJ from the provider in dados.
         /// </summary>
         private string GetXmlCancelarNfseEnvio(_NFSE.Resources.Class.NFSECancelar dados)
         {
@@ -170,17 +169,16 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseCaxias
 
             // Although the variable is called signature, it first holds the unsigned request, and
             // the signature is appended to it afterwards.
-            var signature = "<pedCancelaNFSe versao=\"1.0\"><CNPJ>" + dados.Prestador.CPFCNPJ + "</CNPJ>" +
-                            "<chvAcessoNFS-e>" + dados.CodigoVerificacao + "</chvAcessoNFS-e>" +
-                            "<motivo>1</motivo></pedCancelaNFSe>";
+            var signature = XmlUtils.Serializar(xsdPedidoCancelamentoLote, false, null);
 
             var xmlDocumentNfse = XmlUtils.GetXmlDocument(signature);
             var signatureDocumentNfse = XmlUtils.GetSignature(xmlDocumentNfse, "", Certificado);
 
-            signature = signature.Replace("</pedCancelaNFSe>", signatureDocumentNfse + "</pedCancelaNFSe>");
+            signature = signature.Replace("</pedidoCancelamentoLote>", signatureDocumentNfse + "</pedidoCancelamentoLote>");
+            signature = signature.Replace("<?xml version=\"1.0\" encoding=\"utf-16\"?>", "");
 
 
-            var result = string.Format("<tns:cancelarNotaFiscal xmlns:tns=\"http://ws.pc.gif.com.br/\"><xml>{0}</xml></tns:cancelarNotaFiscal>",
+            var result = string.Format("<tns:cancelarLote xmlns:tns=\"http://ws.pc.gif.com.br/\"><xml>{0}</xml></tns:cancelarLote>",
                                       signature);
 
             return result;
