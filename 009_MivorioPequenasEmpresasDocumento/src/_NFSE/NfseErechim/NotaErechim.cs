@@ -27,7 +27,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseErechim
                     Id = "Lote_" + NFSETransmitir.Numero,
                     QuantidadeRps = 1,
                     NumeroLote = NFSETransmitir.Numero,
-                    CpfCnpj = new tcCpfCnpj { Item = NFSETransmitir.Prestador.CPFCNPJ },
+                    CpfCnpj = new tcCpfCnpj { Item = NFSETransmitir.Prestador.CPFCNPJ, ItemElementName = NFSETransmitir.Prestador.CPFCNPJ.Length > 11 ? ItemChoiceType.Cnpj : ItemChoiceType.Cpf },
                     InscricaoMunicipal = NFSETransmitir.Prestador.IM,
                     ListaRps = ObterListaRps()
                 }
@@ -48,6 +48,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseErechim
         private string GerarCabecalho() => new StringBuilder()
                                .Append("<cabecalho xmlns=\"http://www.abrasf.org.br/nfse.xsd\" versao=\"0.01\">")
                                .Append("<versaoDados>2.01</versaoDados>")
+                               .Append("</cabecalho>")
                                .ToString();
 
         /// <summary>
@@ -83,7 +84,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseErechim
             {
                 Prestador = new tcIdentificacaoPrestador
                 {
-                    CpfCnpj = new tcCpfCnpj { Item = dados.Prestador.CPFCNPJ },
+                    CpfCnpj = new tcCpfCnpj { Item = dados.Prestador.CPFCNPJ, ItemElementName = dados.Prestador.CPFCNPJ.Length > 11 ? ItemChoiceType.Cnpj : ItemChoiceType.Cpf },
                     InscricaoMunicipal = dados.Prestador.IM
                 },
                 Faixa = new ConsultarNfseFaixaEnvioFaixa
@@ -110,7 +111,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseErechim
                         CodigoCancelamentoSpecified = true,
                         IdentificacaoNfse = new tcIdentificacaoNfse
                         {
-                            CpfCnpj = new tcCpfCnpj { Item = dados.Prestador.CPFCNPJ },
+                            CpfCnpj = new tcCpfCnpj { Item = dados.Prestador.CPFCNPJ, ItemElementName = dados.Prestador.CPFCNPJ.Length > 11 ? ItemChoiceType.Cnpj : ItemChoiceType.Cpf },
                             InscricaoMunicipal = dados.Prestador.IM,
                             CodigoMunicipio = dados.Prestador.CodigoMunicipio,
                             Numero = dados.Numero
@@ -187,7 +188,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseErechim
 
         private tcIdentificacaoPrestador ObterPrestador() => new tcIdentificacaoPrestador
         {
-            CpfCnpj = new tcCpfCnpj { Item = NFSETransmitir.Prestador.CPFCNPJ },
+            CpfCnpj = new tcCpfCnpj { Item = NFSETransmitir.Prestador.CPFCNPJ, ItemElementName = NFSETransmitir.Prestador.CPFCNPJ.Length > 11 ? ItemChoiceType.Cnpj : ItemChoiceType.Cpf },
             InscricaoMunicipal = NFSETransmitir.Prestador.IM,
         };
 
