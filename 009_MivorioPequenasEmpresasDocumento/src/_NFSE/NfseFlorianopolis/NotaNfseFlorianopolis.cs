@@ -90,7 +90,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseFlorianopolis
         {
             return new tcCodigoPostal
                        {
-                           Item = NFSETransmitir.Prestador.Endereco.CEP,
+                           Item = NFSETransmitir.Tomador.Endereco.CEP,
                        };
         }
 
@@ -98,7 +98,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseFlorianopolis
         {
             return new tcMunicipio
                        {
-                           Item = NFSETransmitir.Prestador.CodigoMunicipio
+                           Item = NFSETransmitir.Tomador.Endereco.CodigoMunicipio
                        };
         }
 
