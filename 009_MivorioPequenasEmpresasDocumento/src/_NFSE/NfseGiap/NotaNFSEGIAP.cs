@@ -52,7 +52,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseGiap
 	                ValorCofins = NFSETransmitir.Servico.ValorCofins.ToString().Replace(".", ","),
                     NumeroCnaeAtividade = NFSETransmitir.Servico.CodigoCnae.ToString(),
 	                CnaeItemLista = NFSETransmitir.Servico.ItemListaServico.GetNumber(),
-	                AliquotaSimplesNascional = (NFSETransmitir.Servico.Aliquota*100m).ToString(System.Globalization.CultureInfo.CurrentCulture),
+	                AliquotaSimplesNascional = (NFSETransmitir.Servico.Aliquota*100m).ToString(System.Globalization.CultureInfo.CurrentCulture).Replace(".", ","),
 	                NomCidadePrestacao = NFSETransmitir.Prestador.Endereco.DescricaoMunicipio,
 	                NomUfPrestacao = NFSETransmitir.Prestador.Endereco.UF,
 	                IssPagoTomadorServico = NFSETransmitir.Servico.IssRetido == Confirmacao.Sim ? "S" : "N",
