@@ -7,6 +7,7 @@ using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Enums;
 using Mivorio.PequenasEmpresas.Utils;
 using System;
 using System.Collections.Generic;
+using System.Globalization;
 using System.Linq;
 using System.Security.Cryptography.X509Certificates;
 using System.Text;
@@ -310,7 +311,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJuazeiroNorte
                if (retorno != null && retorno.Mensagens.Count > 0)
                {
                     foreach (var item in retorno.Mensagens)
-                         dicionario.Add(item.Codigo, $"{item.Mensagem}{Environment.NewLine}Correção: {item.Correcao}");
+                         dicionario[item.Codigo] = (dicionario.TryGetValue(item.Codigo, out var anterior) ? anterior + Environment.NewLine : "") + $"{item.Mensagem}{Environment.NewLine}Correção: {item.Correcao}";
                } 
                else if(xmlWebMethod is ConsultarLoteRpsRespostaListaNfse || xmlWebMethod is tcCancelamentoNfse)
                     Xml = TratarXmlRetorno(webMethodReturn.ToString());
@@ -526,11 +527,11 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseJuazeiroNorte
                // The "p1:" prefix only exists after serialising with the namespaces set above, so
                // this lookup must run on serialised output.
                var aliquota = ObterConteudoTagXml(xml, "<p1:Aliquota>");
-               var valor = Convert.ToDecimal(aliquota.Replace(".", ","));
+               var valor = Convert.ToDecimal(aliquota, CultureInfo.InvariantCulture);
 
                // The rate is sent as a percentage with one decimal. For example, "0.05" becomes
-               // 5.00 and then "5.0". The dot is swapped for a comma before parsing, so the parse
-               // relies on a culture whose decimal separator is a comma. The result is written
+               // 5.00 and then "5.0". The value is parsed with the invariant culture, whose
+               // decimal separator is a dot. The result is written
                // back with a dot.
                return xml.Replace("<p1:Aliquota>" + aliquota, "<p1:Aliquota>" + Math.Round(valor * 100, 1).ToString().Replace(",", "."));
           }
