@@ -54,7 +54,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseOsasco
                     versao = "1.00",
                     QuantidadeRps = 1,
                     NumeroLote = (NFSETransmitir.Serie + NFSETransmitir.Numero),
-                    CpfCnpj = new tcCpfCnpj() { Item = NFSETransmitir.Prestador.CPFCNPJ },
+                    CpfCnpj = new tcCpfCnpj() { Item = NFSETransmitir.Prestador.CPFCNPJ, ItemElementName = NFSETransmitir.Prestador.CPFCNPJ.Length > 11 ? ItemChoiceType.Cnpj : ItemChoiceType.Cpf },
                     InscricaoMunicipal = NFSETransmitir.Prestador.IM,
                     ListaRps = GetListaRps()
                 }
@@ -145,7 +145,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseOsasco
         {
             return new tcIdentificacaoPrestador()
             {
-                CpfCnpj = new tcCpfCnpj() { Item = NFSETransmitir.Prestador.CPFCNPJ },
+                CpfCnpj = new tcCpfCnpj() { Item = NFSETransmitir.Prestador.CPFCNPJ, ItemElementName = NFSETransmitir.Prestador.CPFCNPJ.Length > 11 ? ItemChoiceType.Cnpj : ItemChoiceType.Cpf },
                 InscricaoMunicipal = NFSETransmitir.Prestador.IM
             };
         }
@@ -187,7 +187,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseOsasco
                         CodigoCancelamento = (SByte)dados.TipoCancelamento,
                         IdentificacaoNfse = new tcIdentificacaoNfse()
                         {
-                            CpfCnpj = new tcCpfCnpj() { Item = dados.Prestador.CPFCNPJ },
+                            CpfCnpj = new tcCpfCnpj() { Item = dados.Prestador.CPFCNPJ, ItemElementName = dados.Prestador.CPFCNPJ.Length > 11 ? ItemChoiceType.Cnpj : ItemChoiceType.Cpf },
                             InscricaoMunicipal = dados.Prestador.IM,
                             CodigoMunicipio = dados.Prestador.CodigoMunicipio,
                             Numero = dados.Numero
@@ -227,14 +227,14 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseOsasco
 
         String GetXmlConsultarSituacaoLoteRpsEnvio(String protocolo)
         {
-            return GetXml(new ConsultarLoteRpsEnvio { Protocolo = protocolo, Prestador = new tcIdentificacaoPrestador() { CpfCnpj = new tcCpfCnpj() { Item = NFSETransmitir.Prestador.CPFCNPJ }, InscricaoMunicipal = NFSETransmitir.Prestador.IM } });
+            return GetXml(new ConsultarLoteRpsEnvio { Protocolo = protocolo, Prestador = new tcIdentificacaoPrestador() { CpfCnpj = new tcCpfCnpj() { Item = NFSETransmitir.Prestador.CPFCNPJ, ItemElementName = NFSETransmitir.Prestador.CPFCNPJ.Length > 11 ? ItemChoiceType.Cnpj : ItemChoiceType.Cpf }, InscricaoMunicipal = NFSETransmitir.Prestador.IM } });
         }
 
         String GetConsultarLoteRpsEnvio(String protocolo)
         {
             return GetXml(new ConsultarLoteRpsEnvio
             {
-                Prestador = new tcIdentificacaoPrestador() { CpfCnpj = new tcCpfCnpj() { Item = NFSETransmitir.Prestador.CPFCNPJ }, InscricaoMunicipal = NFSETransmitir.Prestador.IM },
+                Prestador = new tcIdentificacaoPrestador() { CpfCnpj = new tcCpfCnpj() { Item = NFSETransmitir.Prestador.CPFCNPJ, ItemElementName = NFSETransmitir.Prestador.CPFCNPJ.Length > 11 ? ItemChoiceType.Cnpj : ItemChoiceType.Cpf }, InscricaoMunicipal = NFSETransmitir.Prestador.IM },
                 Protocolo = protocolo,
             });
         }
