@@ -270,13 +270,10 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfsePortoVelho
             // order.
             while (retornoXml.Contains("<MensagemRetorno>"))
             {
-                // The start sits 17 characters (the length of "<MensagemRetorno>") before the
-                // opening tag, and the slice runs up to the closing tag. Removing that slice drops
-                // the opening tag, so each pass finds the next message and the loop ends. If the
-                // tag appears within the first 17 characters, the index is negative and Substring
-                // throws.
-                var inicio = retornoXml.IndexOf("<MensagemRetorno>") - 17;
-                var fim = retornoXml.IndexOf("</MensagemRetorno>");
+                // The slice runs from the opening tag through the end of its closing tag. Removing
+                // that slice drops both tags, so each pass finds the next message and the loop ends.
+                var inicio = retornoXml.IndexOf("<MensagemRetorno>");
+                var fim = retornoXml.IndexOf("</MensagemRetorno>", inicio) + "</MensagemRetorno>".Length;
                 var totalCaracteres = fim - inicio;
 
                 retorno.Mensagens.Add(MontarObjetoXml(retornoXml.Substring(inicio, totalCaracteres)));
@@ -437,11 +434,12 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfsePortoVelho
             try
             {
                 // When the reply has no protocol, NFSETransmitir.Protocolo is left unchanged.
-                if (webMethodReturn.ToString().Contains("Protocolo"))
+                var xmlRetorno = TratarXmlRetorno(webMethodReturn.ToString());
+                if (xmlRetorno.Contains("<Protocolo>"))
                 {
                     NFSETransmitir.Protocolo =
-                        webMethodReturn.ToString()
-                            .Remove(0, (webMethodReturn.ToString().IndexOf("<Protocolo>") + 11))
+                        xmlRetorno
+                            .Remove(0, (xmlRetorno.IndexOf("<Protocolo>") + 11))
                             .Replace("\r\n", "")
                             .Replace("</Protocolo></EnviarLoteRpsResposta>", "");
                 }
