@@ -460,21 +460,26 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseCanoas
 
             if(webMethodReturn.ToString().Contains("ConsultarLoteRpsResposta"))
             {
-                // Dictionary.Add throws if the service repeats an error code. GetNFSERetorno
-                // catches that and returns the raw reply instead.
+                // Messages with a repeated error code are joined under the same key.
                 foreach (XElement xElement in values)
-                    erros.Add(xElement.GetNodeValue(@"Codigo".ToXPathElement(false)),
+                {
+                    var codigo = xElement.GetNodeValue(@"Codigo".ToXPathElement(false));
+                    erros[codigo] = (erros.TryGetValue(codigo, out var anterior) ? anterior + "\r\n" : "") +
                               xElement.GetNodeValue(@"Mensagem".ToXPathElement(false)) +
-                              xElement.GetNodeValue(@"Correcao".ToXPathElement(false)));
+                              xElement.GetNodeValue(@"Correcao".ToXPathElement(false));
+                }
             }
             else if (webMethodReturn.ToString().Contains("CancelarNfseResposta"))
             {
                 // Error E79 gets the message plus a hint to query the NFS-e status; other cancel
                 // errors report only the correction text.
                 foreach (XElement xElement in values)
-                    erros.Add(xElement.GetNodeValue(@"Codigo".ToXPathElement(false)),
-                       xElement.GetNodeValue(@"Codigo".ToXPathElement(false))=="E79"?xElement.GetNodeValue(@"Mensagem".ToXPathElement(false))+ ".\r\nUtilize a Consulta Status NFS-e!":
+                {
+                    var codigo = xElement.GetNodeValue(@"Codigo".ToXPathElement(false));
+                    erros[codigo] = (erros.TryGetValue(codigo, out var anterior) ? anterior + "\r\n" : "") +
+                       (xElement.GetNodeValue(@"Codigo".ToXPathElement(false))=="E79"?xElement.GetNodeValue(@"Mensagem".ToXPathElement(false))+ ".\r\nUtilize a Consulta Status NFS-e!":
                        xElement.GetNodeValue(@"Correcao".ToXPathElement(false)));
+                }
                 // On a cancel with no errors, the reply holding the cancellation request becomes
                 // the stored Xml, so GetNFSERetorno returns it.
                 if (erros.Count == 0)
@@ -484,10 +489,13 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseCanoas
             else
             {
                 foreach (XElement xElement in values)
-                    erros.Add(xElement.GetNodeValue(@"Codigo".ToXPathElement(false)),
+                {
+                    var codigo = xElement.GetNodeValue(@"Codigo".ToXPathElement(false));
+                    erros[codigo] = (erros.TryGetValue(codigo, out var anterior) ? anterior + "\r\n" : "") +
                               xElement.GetNodeValue(@"Mensagem".ToXPathElement(false)) +
                               xElement.GetNodeValue(@"Correcao".ToXPathElement(false),
-                                                    value => string.Format("\r\nCorreção: {0}", value)));
+                                                    value => string.Format("\r\nCorreção: {0}", value));
+                }
             }
 
             return erros;

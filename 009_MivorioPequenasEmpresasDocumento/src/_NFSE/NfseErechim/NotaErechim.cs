@@ -200,11 +200,10 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseErechim
             // cancellation response.
             var itens = ObterItens(webMethodReturn.ToString());
 
-            // Error lists are keyed by Codigo, so two messages with the same code make
-            // Dictionary.Add throw; GetNFSERetorno catches that and returns only the raw XML.
+            // Error lists are keyed by Codigo; messages with the same code are joined under it.
             if (itens is ListaMensagemRetorno)
                 foreach (var mensagem in ((ListaMensagemRetorno)itens).MensagemRetorno.ToList())
-                    ret.Add(mensagem.Codigo, $"{mensagem.Mensagem}{Environment.NewLine}Correção: {mensagem.Correcao}");
+                    ret[mensagem.Codigo] = (ret.TryGetValue(mensagem.Codigo, out var anterior) ? anterior + Environment.NewLine : "") + $"{mensagem.Mensagem}{Environment.NewLine}Correção: {mensagem.Correcao}";
             else if (itens is ConsultarLoteRpsRespostaListaNfse || itens is tcCancelamentoNfse)
                 Xml = webMethodReturn.ToString();
 

@@ -251,7 +251,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseOsasco
             if (item is ListaMensagemRetorno)
             {
                 foreach (var mensagem in ((ListaMensagemRetorno)item).MensagemRetorno.ToList())
-                    retorno.Add(mensagem.Codigo, String.Format("{0}{2}Correção: {1}", mensagem.Mensagem, mensagem.Correcao, Environment.NewLine));
+                    retorno[mensagem.Codigo] = (retorno.TryGetValue(mensagem.Codigo, out var anterior) ? anterior + Environment.NewLine : "") + String.Format("{0}{2}Correção: {1}", mensagem.Mensagem, mensagem.Correcao, Environment.NewLine);
             }
             else if (item is ConsultarLoteRpsRespostaListaNfse || item is tcCancelamentoNfse) Xml = webMethodReturn.ToString();
             return retorno;

@@ -224,11 +224,10 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfsePortoVelho
             {
                 foreach (var msgRetorno in retornoLoteRps.Mensagens)
                 {
-                    // Dictionary.Add throws on a repeated message code. GetNFSERetorno catches
-                    // that and returns only the raw XML, with no messages.
-                    alertas.Add(msgRetorno.Codigo,
+                    // Messages with a repeated code are joined under the same key.
+                    alertas[msgRetorno.Codigo] = (alertas.TryGetValue(msgRetorno.Codigo, out var anterior) ? anterior + Environment.NewLine : "") +
                         string.Format("{0}{2}Correção: {1}", msgRetorno.Mensagem, msgRetorno.Correcao,
-                            Environment.NewLine));
+                            Environment.NewLine);
                 }
             }
             else if (itens is ConsultarLoteRpsRespostaListaNfse || itens is tcCancelamentoNfse)

@@ -225,10 +225,14 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseRecife
                 var mensagensRetorno = webMethodReturn.ToXDocument().Root.XPathSelectElements("MensagemRetorno".ToXPathElement(true));
                 foreach (XElement element in mensagensRetorno)
                 {
-                    // Entries with a blank message are skipped. A repeated Codigo makes
-                    // Dictionary.Add throw.
+                    // Entries with a blank message are skipped. Messages with a repeated Codigo
+                    // are joined under the same key.
                     if (element.GetNodeValue("Mensagem".ToXPathElement()).Trim() != "")
-                        dicMensagemRetorno.Add(element.GetNodeValue("Codigo".ToXPathElement()), element.GetNodeValue("Mensagem".ToXPathElement()) + element.GetNodeValue("Correcao".ToXPathElement(), value => "\r\nCorreção: " + value));
+                    {
+                        var codigo = element.GetNodeValue("Codigo".ToXPathElement());
+                        var mensagem = element.GetNodeValue("Mensagem".ToXPathElement()) + element.GetNodeValue("Correcao".ToXPathElement(), value => "\r\nCorreção: " + value);
+                        dicMensagemRetorno[codigo] = dicMensagemRetorno.ContainsKey(codigo) ? dicMensagemRetorno[codigo] + "\r\n" + mensagem : mensagem;
+                    }
                 }
             }
 

@@ -229,13 +229,14 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseSalvador
             // This collects every MensagemRetorno anywhere under the root. Codigo becomes the key;
             // the text is Mensagem plus an optional "Correção" line.
             var mensagens = XDocumentUtils.ToXDocument(webMethodReturn).Root.XPathSelectElements(XDocumentUtils.ToXPathElement("MensagemRetorno", true));
-            // Dictionary.Add throws if the same Codigo appears twice. GetNFSERetorno catches that
-            // and then returns only the raw XML.
+            // Messages with a repeated Codigo are joined under the same key.
             foreach (var mensagem in mensagens)
-                descricoes.Add(
-                    XDocumentUtils.GetNodeValue(mensagem, XDocumentUtils.ToXPathElement("Codigo")),
+            {
+                var codigo = XDocumentUtils.GetNodeValue(mensagem, XDocumentUtils.ToXPathElement("Codigo"));
+                descricoes[codigo] = (descricoes.TryGetValue(codigo, out var anterior) ? anterior + "\r\n" : "") +
                     XDocumentUtils.GetNodeValue(mensagem, XDocumentUtils.ToXPathElement("Mensagem")) +
-                    XDocumentUtils.GetNodeValue(mensagem, XDocumentUtils.ToXPathElement("Correcao"), value => "\r\nCorreção: " + value));
+                    XDocumentUtils.GetNodeValue(mensagem, XDocumentUtils.ToXPathElement("Correcao"), value => "\r\nCorreção: " + value);
+            }
             // When the reply carries no messages, the raw reply is kept in Xml so it is still
             // reported.
             if (!descricoes.Any())

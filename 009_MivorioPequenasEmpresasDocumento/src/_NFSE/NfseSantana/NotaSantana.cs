@@ -259,10 +259,9 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseSantana
             var itens = GetItens(webMethodReturn.ToString());
             if (itens is ListaMensagemRetorno)
             {
-                // Dictionary.Add throws if the service repeats a message code. GetNFSERetorno
-                // catches that and returns only the raw reply XML.
+                // Messages with a repeated code are joined under the same key.
                 foreach (var item in ((ListaMensagemRetorno)itens).MensagemRetorno.ToList())
-                    dicionario.Add(item.Codigo, string.Format("{0}{2}Correção: {1}", item.Mensagem, item.Correcao, Environment.NewLine));
+                    dicionario[item.Codigo] = (dicionario.TryGetValue(item.Codigo, out var anterior) ? anterior + Environment.NewLine : "") + string.Format("{0}{2}Correção: {1}", item.Mensagem, item.Correcao, Environment.NewLine);
             }
             else if (itens is ConsultarLoteRpsRespostaListaNfse || itens is tcCancelamentoNfse)
             {

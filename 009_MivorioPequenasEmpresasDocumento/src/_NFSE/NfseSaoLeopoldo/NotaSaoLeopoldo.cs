@@ -269,9 +269,9 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseSaoLeopoldo
             if (item is ListaMensagemRetorno)
             {
                 foreach (var tcMensagemRetorno in ((ListaMensagemRetorno)item).MensagemRetorno.ToList())
-                    mensagemRetorno.Add(tcMensagemRetorno.Codigo,
+                    mensagemRetorno[tcMensagemRetorno.Codigo] = (mensagemRetorno.TryGetValue(tcMensagemRetorno.Codigo, out var anterior) ? anterior + Environment.NewLine : "") +
                                         string.Format("{0}{2}Correção: {1}", tcMensagemRetorno.Mensagem,
-                                                      tcMensagemRetorno.Correcao, Environment.NewLine));
+                                                      tcMensagemRetorno.Correcao, Environment.NewLine);
             }
             else if (item is ConsultarLoteRpsRespostaListaNfse || item is tcCancelamentoNfse)
             {
