@@ -315,7 +315,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseSalvador
             {
                 return new NFSERetorno
                 {
-                    Mensagens = string.IsNullOrEmpty(NFSETransmitir?.Protocolo) ? GetMensagensRetorno(webMethodReturn) : new Dictionary<string, string>(),
+                    Mensagens = GetMensagensRetorno(webMethodReturn),
                     Protocolo = NFSETransmitir != null ? NFSETransmitir.Protocolo : "",
                     Xml = string.IsNullOrEmpty(Xml) || CurrentOperation == Operation.Consultar ? webMethodReturn.ToString() : Xml,
                     XmlConsulta = webMethodReturn.ToString()
