@@ -124,7 +124,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseSantana
                 InscricaoMunicipal = NFSETransmitir.Tomador.IM,
                 CpfCnpj = new tcCpfCnpj
                 {
-                    Item = NFSETransmitir.Prestador.CPFCNPJ
+                    Item = NFSETransmitir.Tomador.CPFCNPJ
                 }
             };
         }
@@ -307,7 +307,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseSantana
                             {
                                 CpfCnpj = new tcCpfCnpj
                                 {
-                                    Item = NFSETransmitir.Prestador.CPFCNPJ
+                                    Item = dados.Prestador.CPFCNPJ
                                 },
                                 InscricaoMunicipal = dados.Prestador.IM,
                                 CodigoMunicipio = dados.Prestador.CodigoMunicipio,
