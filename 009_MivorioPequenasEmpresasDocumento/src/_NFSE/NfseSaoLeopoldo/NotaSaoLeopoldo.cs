@@ -294,8 +294,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseSaoLeopoldo
             // contains both names.
             if (xmlWebMethodReturn.Contains("ConsultarLoteRpsResposta"))
                 return XmlUtils.Deserializar<ConsultarLoteRpsResposta>(xmlWebMethodReturn).Item;
-            if (xmlWebMethodReturn.Contains("EnviarLoteRpsSincronoResposta"))
-                return XmlUtils.Deserializar<EnviarLoteRpsResposta>(xmlWebMethodReturn).Items;
+            if (xmlWebMethodReturn.Contains("EnviarLoteRpsResposta") || xmlWebMethodReturn.Contains("EnviarLoteRpsSincronoResposta"))
+                return XmlUtils.Deserializar<EnviarLoteRpsResposta>(xmlWebMethodReturn).Items.OfType<ListaMensagemRetorno>().FirstOrDefault();
             return XmlUtils.Deserializar<CancelarNfseResposta>(xmlWebMethodReturn).Item;
         }
 

@@ -44,6 +44,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseSaoLeopoldo.R
         [System.Xml.Serialization.XmlIgnore]
         public global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseSaoLeopoldo.Resources.Class.ItemsChoiceType3[] ItemsElementName { get; set; }
         [System.Xml.Serialization.XmlElement("Protocolo", typeof(string))]
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseSaoLeopoldo.Resources.Class.ListaMensagemRetorno))]
         [System.Xml.Serialization.XmlChoiceIdentifier("ItemsElementName")]
         public object[] Items { get; set; }
     }
@@ -58,6 +59,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NfseSaoLeopoldo.R
     public enum ItemsChoiceType3
     {
         Protocolo,
+        ListaMensagemRetorno,
     }
     public partial class ListaMensagemRetorno
     {
