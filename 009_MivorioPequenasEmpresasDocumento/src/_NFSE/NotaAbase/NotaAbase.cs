@@ -606,8 +606,10 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaAbase
         {
             CurrentOperation = Operation.Consultar;
             // The reply goes through AguardaProcessamentoNfse, so only a lot with status "4" whose
-            // invoice query contains CompNfse passes a non-null value on.
-            return GetNFSERetorno(AguardaProcessamentoNfse(GetWebService().ExecuteMethod<object>(this.ConsultarWebServiceMethodName, GetWebMethodParamsConsultar(dados)), dados));
+            // invoice query contains CompNfse replaces the lot status reply with the invoice reply.
+            object resposta = GetWebService().ExecuteMethod<object>(this.ConsultarWebServiceMethodName, GetWebMethodParamsConsultar(dados));
+            object retorno = AguardaProcessamentoNfse(resposta, dados);
+            return GetNFSERetorno(retorno ?? resposta);
         }
         #endregion
         #endregion
