@@ -521,6 +521,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaArrecadaMais.
             catch (System.Exception)
             {
                 xtw.Close();
+                throw;
             }
             finally
             {
