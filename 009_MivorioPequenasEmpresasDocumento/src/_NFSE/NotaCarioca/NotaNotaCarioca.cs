@@ -292,7 +292,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaCarioca
         /// <summary>
         /// Polls the batch status up to 10 times. The attempt counter is already 1 at the first
         /// call, so every call waits 5000 ms first. Polling stops early when the response is null,
-        /// when Items is empty, or when Items[1] parses to 3 or more. A non-numeric Items[1] makes
+        /// when Items has fewer than two elements, or when Items[1] parses to 3 or more. A non-numeric Items[1] makes
         /// int.Parse throw.
         /// </summary>
         private void AguardarProcessamentoLote(string protocolo)
@@ -309,7 +309,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaCarioca
                                                                                      GetXmlConsultarSituacaoLoteRpsEnvio(protocolo)).
                                                       Deserializar<ConsultarSituacaoLoteRpsResposta>(),
                                                       tentativas == 0 ? 0 : 5000);
-            } while ((loteRpsReposta != null && loteRpsReposta.Items.Length > 0 &&
+            } while ((loteRpsReposta != null && loteRpsReposta.Items.Length > 1 &&
                       (int.Parse(loteRpsReposta.Items[1].ToString())) < 3) &&
                      tentativas < 10);
         }

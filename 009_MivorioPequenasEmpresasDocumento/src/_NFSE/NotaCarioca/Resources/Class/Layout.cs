@@ -32,6 +32,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaCarioca.Resou
     {
         [System.Xml.Serialization.XmlElement("NumeroLote", typeof(string))]
         [System.Xml.Serialization.XmlElement("Situacao", typeof(sbyte))]
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(System.Xml.XmlElement))]
         public object[] Items { get; set; }
     }
     [System.Xml.Serialization.XmlType(Namespace = "http://www.abrasf.org.br/ABRASF/arquivos/nfse.xsd")]
