@@ -230,7 +230,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaFiorilli.Reso
         {
             return new tcDadosTomador
             {
-                RazaoSocial = NFSETransmitir.Tomador.RazaoSocial.Length > 10 ? NFSETransmitir.Tomador.RazaoSocial.Substring(0, 10) : NFSETransmitir.Tomador.RazaoSocial,
+                RazaoSocial = NFSETransmitir.Tomador.RazaoSocial,
 
                 IdentificacaoTomador = GetIdentificacaoTomador(),
 
