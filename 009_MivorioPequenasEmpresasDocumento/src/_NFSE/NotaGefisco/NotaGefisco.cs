@@ -144,7 +144,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaGefisco
                 nValorIss = NFSETransmitir.Servico.ValorIss,
                 nValorBaseCalculo = NFSETransmitir.Servico.BaseCalculo,
                 tTomador = this.GetTomador(),
-                iLinhas = NFSETransmitir.Servicos.Count,
+                iLinhas = (NFSETransmitir.Servicos == null ? 1 : NFSETransmitir.Servicos.Count),
                 nIrAliquota = NFSETransmitir.Servico.AliquotaIr,
                 nIrValor = NFSETransmitir.Servico.ValorIr,
                 nPisPasep = NFSETransmitir.Servico.ValorPis,
