@@ -39,7 +39,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaImperatriz
         {
             cabecalhoNfseLote cabecalho = new cabecalhoNfseLote()
             {
-                ambiente = TAmb.Item2,
+                ambiente = Ambiente == Ambiente.Producao ? TAmb.Item1 : TAmb.Item2,
                 versao = "1.00"
             };
 
@@ -120,7 +120,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaImperatriz
         {
             return new endereco()
             {
-                logradouro=  dadosEndereco.Bairro,
+                logradouro=  dadosEndereco.Logradouro,
                 complemento= dadosEndereco.Complemento,
                 bairro = dadosEndereco.Bairro,
                 cep=Convert.ToInt32(dadosEndereco.CEP),
@@ -166,9 +166,9 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaImperatriz
             return new localPrestacao()
             {
                 codigoEstado = UF(dadosEnvio.Prestador.Endereco.UF),
-                descricaoEstado = dadosEnvio.Tomador.Endereco.UF,
+                descricaoEstado = dadosEnvio.Prestador.Endereco.UF,
                 codigoMunipio=  dadosEnvio.Prestador.CodigoSiafi.ToString(),
-                descricaoMunicipio=  dadosEnvio.Tomador.Endereco.DescricaoMunicipio,
+                descricaoMunicipio=  dadosEnvio.Prestador.Endereco.DescricaoMunicipio,
             };
             
         }
@@ -254,7 +254,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaImperatriz
             try
             {
                 RecepcaoNFSeService WS = new RecepcaoNFSeService();
-                string cab = RetornarXmlCabecalhoCancelamentoNfseLote();
+                string cab = GetXMLCabecalho();
                return WS.executar(cab, GetXMLNfse(dados))  .ToString();
             }
             catch (Exception ex)
