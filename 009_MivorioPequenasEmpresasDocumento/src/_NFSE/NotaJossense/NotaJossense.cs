@@ -430,11 +430,16 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaJossense
             }
             else
             {
-                // Cancellation replies are deserialized but add no messages, so this branch always
-                // yields an empty dictionary.
+                // Cancellation replies add their messages when the reply carries a message list.
                 retorno = XmlUtils
                     .Deserializar<CancelarNfseResposta>(xmlWebMethodReturn)
                     .Item;
+
+                if (retorno is ListaMensagemRetorno)
+                {
+                    ((ListaMensagemRetorno)retorno).MensagemRetorno.ToList().ForEach(x =>
+                        AdicionarErro(ref mensagens, x));
+                }
             }
 
             return mensagens;

@@ -16,6 +16,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaJossense.Clas
     [System.Xml.Serialization.XmlRoot(Namespace = "http:/www.abrasf.org.br/nfse.xsd", IsNullable = false)]
     public partial class CancelarNfseResposta
     {
+        [System.Xml.Serialization.XmlElement("ListaMensagemRetorno", typeof(global::Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaJossense.Class.ListaMensagemRetorno))]
         public object Item { get; set; }
     }
     [System.Xml.Serialization.XmlType(Namespace = "http:/www.abrasf.org.br/nfse.xsd")]
