@@ -160,7 +160,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaNfseSinsoft
                 Tomador = GetTomador(),
                 OptanteSimplesNacional = (sbyte)NFSETransmitir.OptanteSimplesNacional,
                 IncentivoFiscal = (sbyte)NFSETransmitir.IncentivadorCultural,
-                Id = "rps"+NFSETransmitir.Numero+NFSETransmitir.Serie
+                Id = "declaracao"+NFSETransmitir.Numero+NFSETransmitir.Serie
             };
         }
 
@@ -237,9 +237,9 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaNfseSinsoft
             {
                 if (webMethodReturn.ToString().Contains("InfNfse Id="))
                 {
-                    NFSETransmitir.Protocolo = GetAttributeXML(webMethodReturn.ToString(), "Id");
+                    protocolo = GetAttributeXML(webMethodReturn.ToString(), "Id");
 
-                    protocolo = NFSETransmitir.Protocolo; 
+                    if (NFSETransmitir != null) NFSETransmitir.Protocolo = protocolo;
                 }
             }
 
@@ -467,7 +467,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaNfseSinsoft
             if (resposta != null && resposta.Mensagens.Count > 0)
             {
                 foreach (var mensagemRetorno in resposta.Mensagens)
-                   mensagens.Add(mensagemRetorno.Codigo, $"{mensagemRetorno.Mensagem}{Environment.NewLine}Correção: {mensagemRetorno.Correcao}");
+                   mensagens[mensagemRetorno.Codigo] = (mensagens.TryGetValue(mensagemRetorno.Codigo, out var anterior) ? anterior + Environment.NewLine : string.Empty) + $"{mensagemRetorno.Mensagem}{Environment.NewLine}Correção: {mensagemRetorno.Correcao}";
             }
             else if (retorno is ConsultarLoteRpsRespostaListaNfse || retorno is tcCancelamentoNfse)
                 Xml = webMethodReturn.ToString();
@@ -543,7 +543,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaNfseSinsoft
             while (retornoXml.Contains("<MensagemRetorno>"))
             {
                 var inicio = retornoXml.IndexOf("<MensagemRetorno>")-17;
-                var fim = retornoXml.IndexOf("</MensagemRetorno>");
+                var fim = retornoXml.IndexOf("</MensagemRetorno>", inicio);
                 var salto = fim - inicio;
 
                 retorno.Mensagens.Add(MontarObjetoXml(retornoXml.Substring(inicio, salto)));
