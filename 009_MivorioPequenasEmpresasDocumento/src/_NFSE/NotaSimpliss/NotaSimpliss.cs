@@ -352,11 +352,12 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss
                     XmlConsulta = this.Xml
                 };
             }
-            catch
+            catch (Exception ex)
             {
                 return new NFSERetorno
                 {
-                    Xml = XmlUtils.SerializarToXmlDocument(this.BuscarRpsEnvio(), true).InnerXml
+                    Mensagens = new Dictionary<string, string> { { ex.GetType().Name, ex.Message } },
+                    Xml = NFSETransmitir != null ? XmlUtils.SerializarToXmlDocument(this.BuscarRpsEnvio(), true).InnerXml : ""
                 };
             }
         }
