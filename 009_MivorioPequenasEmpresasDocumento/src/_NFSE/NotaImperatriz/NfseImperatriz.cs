@@ -401,11 +401,10 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaImperatriz
                 {
                     if (retorno.Mensagens.Count > 0)
                     {
-                        // The error code is the dictionary key, so a repeated code makes Add
-                        // throw. GetNFSERetorno catches that and returns a result holding only the
-                        // raw XML.
+                        // The error code is the dictionary key; messages sharing a code are
+                        // joined on new lines.
                         foreach (var erroTemp in retorno.Mensagens)
-                            mensagensRetorno.Add(erroTemp.Codigo, string.Format("{0}{2}Correção: {1}", erroTemp.Mensagem, erroTemp.Correcao, Environment.NewLine));
+                            mensagensRetorno[erroTemp.Codigo] = (mensagensRetorno.TryGetValue(erroTemp.Codigo, out var anterior) ? anterior + Environment.NewLine : string.Empty) + string.Format("{0}{2}Correção: {1}", erroTemp.Mensagem, erroTemp.Correcao, Environment.NewLine);
                     }
                 }
 

@@ -364,7 +364,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaJossense
 
         /// <summary>
         /// Maps Codigo to Mensagem, with the Correcao text appended on a new line when it is
-        /// present. Dictionary.Add throws if the same code appears twice in one reply.
+        /// present. Messages sharing a code in one reply are joined on new lines.
         /// </summary>
         private Dictionary<string, string> GetMensagensRetorno(object webMethodReturn)
         {
@@ -375,8 +375,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaJossense
 
             foreach (var mensagem in mensagensRetorno)
             {
-                mensagens.Add(mensagem.GetNodeValue(
-                    XDocumentUtils.ToXPathElement("Codigo")),
+                mensagens[mensagem.GetNodeValue(XDocumentUtils.ToXPathElement("Codigo"))] = (mensagens.TryGetValue(mensagem.GetNodeValue(XDocumentUtils.ToXPathElement("Codigo")), out var anterior) ? anterior + "\r\n" : "") + (
                     mensagem.GetNodeValue(
                         XDocumentUtils.ToXPathElement("Mensagem")) +
                         mensagem.GetNodeValue(XDocumentUtils.ToXPathElement("Correcao"),

@@ -311,12 +311,13 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaSimpliss2_03
             {
                 foreach (var mensagem in simplissRetorno.Mensagens)
                 {
-                    // Dictionary.Add throws on a repeated key, so two messages with the same
-                    // Codigo (two empty codes included) make the whole parse fail. GetNFSERetorno
-                    // then falls back to its catch branch. Example value: "Campo inválido" +
+                    // Messages with the same Codigo (two empty codes included) are joined under
+                    // one key, separated by a newline. Example value: "Campo inválido" +
                     // newline + "Correção: Informe o CNPJ".
-                    mensagensRetorno.Add(mensagem.Codigo,
-                string.Format("{0}{2}Correção: {1}", mensagem.Mensagem, mensagem.Correcao, Environment.NewLine));
+                    var texto = string.Format("{0}{2}Correção: {1}", mensagem.Mensagem, mensagem.Correcao, Environment.NewLine);
+                    mensagensRetorno[mensagem.Codigo] = mensagensRetorno.ContainsKey(mensagem.Codigo)
+                        ? mensagensRetorno[mensagem.Codigo] + Environment.NewLine + texto
+                        : texto;
                 }
             }
             else if (itens is ConsultarLoteRpsRespostaListaNfse || itens is tcCancelamentoNfse)

@@ -94,8 +94,10 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaThema
                 if (element.GetNodeValue("Codigo".ToXPathElement()) != "")
                 {
                     // The value is the message, followed by "Correção: " on a new line when
-                    // Correcao is present. Two messages with the same Codigo make Add throw.
-                    nfeRetorno.Add(element.GetNodeValue("Codigo".ToXPathElement()), element.GetNodeValue("Mensagem".ToXPathElement()) + element.GetNodeValue("Correcao".ToXPathElement(), value => "\r\n" + "Correção: " + value));
+                    // Correcao is present. Messages with the same Codigo are joined on new lines.
+                    var codigo = element.GetNodeValue("Codigo".ToXPathElement());
+                    var mensagem = element.GetNodeValue("Mensagem".ToXPathElement()) + element.GetNodeValue("Correcao".ToXPathElement(), value => "\r\n" + "Correção: " + value);
+                    nfeRetorno[codigo] = nfeRetorno.ContainsKey(codigo) ? nfeRetorno[codigo] + "\r\n" + mensagem : mensagem;
                 }
             }
             return nfeRetorno;

@@ -292,16 +292,15 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin
 			if (webMethodReturn.ToString().Contains("ConsultarLoteRpsResposta"))
 			{
 				Xml = webMethodReturn.ToString();
-				// Dictionary.Add throws ArgumentException when a code repeats. GetNFSERetorno
-				// catches this and returns only the raw XML.
+				// Messages that share a code are joined on new lines.
 				foreach (XElement element in messageElements)
-					erros.Add(element.GetNodeValue("Codigo".ToXPathElement()),
+					erros[element.GetNodeValue("Codigo".ToXPathElement())] = (erros.TryGetValue(element.GetNodeValue("Codigo".ToXPathElement()), out var anterior) ? anterior + "\r\n" : "") + (
 							  element.GetNodeValue("Mensagem".ToXPathElement()) + element.GetNodeValue("Correcao".ToXPathElement()));
 			}
 			else if (webMethodReturn.ToString().Contains("CancelarNfseResposta"))
 			{
 				foreach (XElement element in messageElements)
-					erros.Add(element.GetNodeValue("Codigo".ToXPathElement()),
+					erros[element.GetNodeValue("Codigo".ToXPathElement())] = (erros.TryGetValue(element.GetNodeValue("Codigo".ToXPathElement()), out var anterior) ? anterior + "\r\n" : "") + (
 							  element.GetNodeValue("Codigo".ToXPathElement()) == "E79" ? element.GetNodeValue("Mensagem".ToXPathElement()) + ".\r\nUtilize a Consulta Status NFS-e!" :
 																						 element.GetNodeValue("Correcao".ToXPathElement()));
 				// The cancel reply is stored as the result only when there are no messages and it
@@ -312,7 +311,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin
 			else
 			{
 				foreach (XElement element in messageElements)
-					erros.Add(element.GetNodeValue("Codigo".ToXPathElement()),
+					erros[element.GetNodeValue("Codigo".ToXPathElement())] = (erros.TryGetValue(element.GetNodeValue("Codigo".ToXPathElement()), out var anterior) ? anterior + "\r\n" : "") + (
 							  element.GetNodeValue("Mensagem".ToXPathElement()) + element.GetNodeValue("Correcao".ToXPathElement(), value => "\r\nCorreção: " + value));
 			}
 			return erros;

@@ -363,14 +363,13 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.ProninV2
                 XDocumentUtils.ToXPathElement("MensagemRetorno", nomeUnicoTag: true));
 
             // The response type is detected by its root name in the text. Batch results keep the
-            // whole response in Xml. Each message key is its Codigo, and a repeated Codigo makes
-            // Add throw ArgumentException, which GetNFSERetorno catches.
+            // whole response in Xml. Each message key is its Codigo, and messages sharing a Codigo
+            // are joined on new lines.
             if (webMethodReturn.ToString().Contains("ConsultarLoteRpsResposta"))
             {
                 Xml = webMethodReturn.ToString();
                 foreach (var itemRetorno in mensagensRetorno)
-                    erros.Add(
-                        XDocumentUtils.GetNodeValue(itemRetorno, XDocumentUtils.ToXPathElement("Codigo", false)),
+                    erros[XDocumentUtils.GetNodeValue(itemRetorno, XDocumentUtils.ToXPathElement("Codigo", false))] = (erros.TryGetValue(XDocumentUtils.GetNodeValue(itemRetorno, XDocumentUtils.ToXPathElement("Codigo", false)), out var anterior) ? anterior + "\r\n" : "") + (
                         XDocumentUtils.GetNodeValue(itemRetorno, XDocumentUtils.ToXPathElement("Mensagem", false)) +
                         XDocumentUtils.GetNodeValue(itemRetorno, XDocumentUtils.ToXPathElement("Correcao", false)));
             }
@@ -379,8 +378,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.ProninV2
                 foreach (var itemRetorno in mensagensRetorno)
                 {
                     //Tratamento Especifico nota cancelada para NFE de Serviço
-                    erros.Add(
-                        XDocumentUtils.GetNodeValue(itemRetorno, XDocumentUtils.ToXPathElement("Codigo", false)),
+                    erros[XDocumentUtils.GetNodeValue(itemRetorno, XDocumentUtils.ToXPathElement("Codigo", false))] = (erros.TryGetValue(XDocumentUtils.GetNodeValue(itemRetorno, XDocumentUtils.ToXPathElement("Codigo", false)), out var anterior) ? anterior + "\r\n" : "") + (
                         XDocumentUtils.GetNodeValue(itemRetorno, XDocumentUtils.ToXPathElement("Codigo", false)) == "E79"
                             ? XDocumentUtils.GetNodeValue(itemRetorno, XDocumentUtils.ToXPathElement("Mensagem", false)) + ".\r\nUtilize a Consulta Status NFS-e!"
                             : XDocumentUtils.GetNodeValue(itemRetorno, XDocumentUtils.ToXPathElement("Correcao", false)));
@@ -393,8 +391,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.ProninV2
             }
             else
                 foreach (var itemRetorno in mensagensRetorno)
-                    erros.Add(
-                        XDocumentUtils.GetNodeValue(itemRetorno, XDocumentUtils.ToXPathElement("Codigo", false)),
+                    erros[XDocumentUtils.GetNodeValue(itemRetorno, XDocumentUtils.ToXPathElement("Codigo", false))] = (erros.TryGetValue(XDocumentUtils.GetNodeValue(itemRetorno, XDocumentUtils.ToXPathElement("Codigo", false)), out var anterior) ? anterior + "\r\n" : "") + (
                         XDocumentUtils.GetNodeValue(itemRetorno, XDocumentUtils.ToXPathElement("Mensagem", false)) +
                         XDocumentUtils.GetNodeValue(itemRetorno, XDocumentUtils.ToXPathElement("Correcao", false), value => "\r\nCorreção: " +
                             value));

@@ -335,8 +335,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaFiorilli.Reso
         /// <summary>
         /// A dictionary that is already built is passed through unchanged. Otherwise each
         /// MensagemRetorno becomes a pair whose key is Codigo and whose value is Mensagem, with a
-        /// "Correção" line added when Correcao is present. Two messages with the same Codigo make
-        /// Add throw.
+        /// "Correção" line added when Correcao is present. Messages with the same Codigo are joined
+        /// on new lines.
         /// </summary>
         private Dictionary<string, string> GetMensagensRetorno(object webMethodReturn)
         {
@@ -347,8 +347,11 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaFiorilli.Reso
             var elements = XDocumentUtils.ToXDocument(webMethodReturn).Root.XPathSelectElements((string)XDocumentUtils.ToXPathElement("MensagemRetorno", true));
 
             foreach (XElement element in elements)
-                mensagens.Add(XDocumentUtils.GetNodeValue(element, (string)XDocumentUtils.ToXPathElement("Codigo", false)),
-                              XDocumentUtils.GetNodeValue(element, (string)XDocumentUtils.ToXPathElement("Mensagem", false)) + XDocumentUtils.GetNodeValue(element, (string)XDocumentUtils.ToXPathElement("Correcao", false), (v) => "\r\nCorreção: " + v));
+            {
+                var codigo = XDocumentUtils.GetNodeValue(element, (string)XDocumentUtils.ToXPathElement("Codigo", false));
+                var mensagem = XDocumentUtils.GetNodeValue(element, (string)XDocumentUtils.ToXPathElement("Mensagem", false)) + XDocumentUtils.GetNodeValue(element, (string)XDocumentUtils.ToXPathElement("Correcao", false), (v) => "\r\nCorreção: " + v);
+                mensagens[codigo] = mensagens.ContainsKey(codigo) ? mensagens[codigo] + "\r\n" + mensagem : mensagem;
+            }
 
             return mensagens;
             }

@@ -382,10 +382,12 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaFiorilli.Reso
             var xelements = xdoc.Root.XPathSelectElements("MensagemRetorno".ToXPathElement(true));
 
             foreach (var xelement in xelements)
-                listaMensagens.Add(
-                    xelement.GetNodeValue("Codigo".ToXPathElement(false)),
-                    xelement.GetNodeValue("Mensagem".ToXPathElement(false))
-                    + xelement.GetNodeValue("Correcao".ToXPathElement(false), value => "\r\nCorreção: " + value));
+            {
+                var codigo = xelement.GetNodeValue("Codigo".ToXPathElement(false));
+                var mensagem = xelement.GetNodeValue("Mensagem".ToXPathElement(false))
+                    + xelement.GetNodeValue("Correcao".ToXPathElement(false), value => "\r\nCorreção: " + value);
+                listaMensagens[codigo] = listaMensagens.ContainsKey(codigo) ? listaMensagens[codigo] + "\r\n" + mensagem : mensagem;
+            }
 
             return listaMensagens;
         }
