@@ -131,10 +131,10 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaThema
 
             StringBuilder sb = new System.Text.StringBuilder();
 
-            sb.Append("<NFSEcancelamento xmlns=\"http://server.nfse.thema.inf.br\"><xml>");
+            sb.Append("<cancelarNfse xmlns=\"http://server.nfse.thema.inf.br\"><xml>");
             sb.Append(GetXml(obj).Replace("<?xml version=\"1.0\" encoding=\"utf-8\"?>", "").Replace("<", "&lt;").Replace(">", "&gt;"));
 
-            sb.Append("</xml></NFSEcancelamento>");
+            sb.Append("</xml></cancelarNfse>");
 
             return sb.ToString();
         }
@@ -162,7 +162,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaThema
             // GetNFSERetorno can return the sent document.
             Xml = GetXml(obj, Properties.Resources.Thema_nfse, Properties.Resources.Thema_xmldsig_core_schema20020212);
             var sb = new System.Text.StringBuilder();
-            var unaxml = Xml.Replace("<?xml version=\"1.0\" encoding=\"utf-8\"?>", "").Replace("<", "&lt;").Replace(">", "&gt;");
+            var unaxml = Xml.Replace("<?xml version=\"1.0\" encoding=\"utf-8\"?>", "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;");
             sb.Append("<recepcionarLoteRpsLimitado xmlns=\"http://server.nfse.thema.inf.br\"><xml>");
             sb.Append(unaxml);
             sb.Append("</xml></recepcionarLoteRpsLimitado>");
@@ -196,6 +196,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.NotaThema
         private tcRps GetRps()
         {
             var infRps = GetInfRps();
+            this.SetSpecifiedProperty(infRps);
             return new tcRps()
             {
                 InfRps = infRps,
