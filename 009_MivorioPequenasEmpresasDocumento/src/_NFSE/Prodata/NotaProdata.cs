@@ -212,7 +212,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Prodata
 
             if (situacao != naoEnviada)
             {
-                var item = ((IEnumerable<object>)GetItens(webMethodReturn.ToString())).ElementAtOrDefault(0);
+                var itens = GetItens(webMethodReturn.ToString());
+                var item = itens is IEnumerable<object> ? ((IEnumerable<object>)itens).ElementAtOrDefault(0) : itens;
                 if (item is ListaMensagemRetorno)
                 {
                     foreach (var mensagemRetorno in (((ListaMensagemRetorno)item).MensagemRetorno).ToList())
