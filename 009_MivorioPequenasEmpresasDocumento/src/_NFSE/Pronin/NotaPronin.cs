@@ -248,7 +248,8 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin
 				ValorServicos = NFSETransmitir.Servico.ValorServico,
 				Aliquota = NFSETransmitir.Servico.Aliquota,
 				ValorIssRetido = NFSETransmitir.Servico.ValorIssRetido,
-				OutrasRetencoes = NFSETransmitir.Servico.OutrasRetencoes
+				OutrasRetencoes = NFSETransmitir.Servico.OutrasRetencoes,
+				ValorLiquidoNfse = NFSETransmitir.Servico.ValorServico
 			};
 			// The discount is only subtracted when it is positive. A zero or negative value leaves
 			// the net value untouched.
