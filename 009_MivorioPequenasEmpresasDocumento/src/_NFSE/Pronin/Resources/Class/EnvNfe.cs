@@ -1368,7 +1368,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
         }
 
         /// <summary>
-        /// Rate properties resume here at item 4. The next one declared is item 8.
+        /// Rate properties resume here at item 4. They run through item 8.
         /// </summary>
         [XmlElement(DataType="xsd:string")]
         public string AliquotaItem4
@@ -1409,10 +1409,19 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Pronin.Resources.
             }
         }
 
-        /// <summary>
-        /// Only properties are serialized. A backing field with no public property here is never
-        /// written to the XML.
-        /// </summary>
+        [XmlElement(DataType="xsd:string")]
+        public string AliquotaItem7
+        {
+            get
+            {
+                return this.aliq7Field;
+            }
+            set
+            {
+                this.aliq7Field = value;
+            }
+        }
+
         [XmlElement(DataType="xsd:string")]
         public string AliquotaItem8
         {
