@@ -445,12 +445,13 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.ProninV2
                     XmlConsulta = webMethodReturn.ToString()
                 };
             }
-            catch
+            catch (Exception ex)
             {
-                // When parsing fails, Mensagens is left unset and the stored Xml is joined to the
-                // raw response with " - ".
+                // When parsing fails, Mensagens carries the exception message and the stored Xml is
+                // joined to the raw response with " - ".
                 return new NFSERetorno()
                 {
+                    Mensagens = new Dictionary<string, string> { { "Erro", ex.Message } },
                     Protocolo = NFSETransmitir != null ? NFSETransmitir.Protocolo : "",
                     Xml = Xml + " - " + webMethodReturn.ToString()
                 };
