@@ -359,7 +359,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.ProninV3
         /// <summary>
         /// Picks the result element by whichever result name appears first in this order: consulta,
         /// cancel, then reception. Messages with a blank Mensagem are skipped. Codigo is the key,
-        /// so two messages with the same code make Add throw. Correcao is appended on a new line
+        /// and messages sharing a code are joined on new lines. Correcao is appended on a new line
         /// when present. With no "MensagemRetorno" in the text the result is empty.
         /// </summary>
         private Dictionary<String, String> GetMensagensRetorno(Object webMethodReturn)
@@ -373,7 +373,11 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.ProninV3
                 IEnumerable<XElement> mensagensRetornoXml = XDocumentUtils.ToXDocument(webMethodReturn.ToString()).Root.XPathSelectElements(XDocumentUtils.ToXPathElement("MensagemRetorno"));
                 foreach (XElement mensagemRetorno in mensagensRetornoXml)
                     if (mensagemRetorno.GetNodeValue(XDocumentUtils.ToXPathElement("Mensagem")).Trim() != "")
-                        mensagensRetorno.Add(mensagemRetorno.GetNodeValue(XDocumentUtils.ToXPathElement("Codigo")), mensagemRetorno.GetNodeValue(XDocumentUtils.ToXPathElement("Mensagem")) + mensagemRetorno.GetNodeValue(XDocumentUtils.ToXPathElement("Correcao"), value => "\r\nCorreção: " + value));
+                    {
+                        String codigo = mensagemRetorno.GetNodeValue(XDocumentUtils.ToXPathElement("Codigo"));
+                        String mensagem = mensagemRetorno.GetNodeValue(XDocumentUtils.ToXPathElement("Mensagem")) + mensagemRetorno.GetNodeValue(XDocumentUtils.ToXPathElement("Correcao"), value => "\r\nCorreção: " + value);
+                        mensagensRetorno[codigo] = mensagensRetorno.ContainsKey(codigo) ? mensagensRetorno[codigo] + "\r\n" + mensagem : mensagem;
+                    }
             }
             return mensagensRetorno;
         }
