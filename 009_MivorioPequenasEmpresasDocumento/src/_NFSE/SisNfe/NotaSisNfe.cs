@@ -1,6 +1,7 @@
 using Mivorio.PequenasEmpresas.DocumentosEletronicos.Resources.Enums;
 using System;
 using System.Collections.Generic;
+using System.IO;
 using System.Security.Cryptography.X509Certificates;
 using System.Xml.Serialization;
 using Mivorio.PequenasEmpresas.Utils;
@@ -161,11 +162,13 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.SisNfe
         {
             try
             {
+                var xml = new StringWriter();
+                if (retornoWs != null) new XmlSerializer(typeof(tcDadosNota)).Serialize(xml, retornoWs);
                 var retornoNFSe = new NFSERetorno
                 {
                     Mensagens = GetMensagensRetorno(retorno),
                     Protocolo = "",
-                    Xml = "",
+                    Xml = xml.ToString(),
                 };
                 return retornoNFSe;
             }
