@@ -321,6 +321,7 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Smarapd
             // demand.
             if (NFSETransmitir == null) NFSETransmitir = new NFSETransmitir();
 
+            NFSETransmitir.Prestador = dados.Prestador;
             NFSETransmitir.Usuario = dados.Usuario;
             NFSETransmitir.Senha = dados.Senha;
 
