@@ -82,6 +82,9 @@ namespace Mivorio.PequenasEmpresas.DocumentosEletronicos._NFSE.Softplan
         {
             var response = ConsutarNotaExecute(dados.CodigoVerificacao, dados.Prestador.IM);
 
+            if (response.StatusCode != HttpStatusCode.OK)
+                return dados.Numero;
+
             return new JsonDeserializer().Deserialize<RetornoConsultaNfpse>(response).numero.ToString();
         }
 
