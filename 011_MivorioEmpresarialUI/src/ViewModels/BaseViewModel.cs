@@ -282,7 +282,12 @@ namespace Mivorio.Empresarial.UI.ViewModels
                 return typeof(TS).GetMethod("Buscar").Invoke(servico, new object[] { this.codigo });
             }).ContinueWith((r) =>
             {
-                // A faulted task makes r.Result throw here.
+                // A faulted task shows its error and stops here, before r.Result is read.
+                if (r.Exception != null)
+                {
+                    MessageBox.Show($"Não foi possível pesquisar.{Environment.NewLine}{r.Exception?.InnerException?.InnerException?.Message ?? r.Exception?.InnerException?.Message}", "Atenção", MessageBoxButton.OK, MessageBoxImage.Error);
+                    return;
+                }
                 if (r.Result != null)
                 {
                     // Copies every property into objeto and also into logObjeto. The copy in
@@ -376,9 +381,9 @@ namespace Mivorio.Empresarial.UI.ViewModels
                 Task.Factory.StartNew(() =>
                 {
                     var sucesso = (bool)typeof(TS).GetMethod("Salvar").Invoke(servico, new object[] { objeto });
-                    // The audit runs on the worker thread after the save, whatever its result. It
+                    // The audit runs on the worker thread only after a successful save. It
                     // compares objeto with the snapshot from the last search.
-                    CreateLog();
+                    if (sucesso) CreateLog();
                     return sucesso;
                 }).ContinueWith((r) =>
                 {

@@ -392,7 +392,7 @@ namespace Mivorio.Empresarial.UI.ViewModels.TimeSheet
                         // (TargetInvocationException inside AggregateException). SalvarCallback
                         // unwraps two levels for this reason.
                         var executar = typeof(Servico.TimeSheet.Timesheet).GetMethod("Salvar").Invoke(servico, new Object[] { objeto });
-                        CreateLog();
+                        if ((Boolean)executar) CreateLog();
                         return (Boolean)executar;
                     }).ContinueWith(r => SalvarCallback(r), TaskScheduler.FromCurrentSynchronizationContext());
                 }
@@ -415,7 +415,7 @@ namespace Mivorio.Empresarial.UI.ViewModels.TimeSheet
                     Task.Factory.StartNew(() =>
                     {
                         var executar = typeof(Servico.TimeSheet.Timesheet).GetMethod("Salvar").Invoke(servico, new Object[] { objeto });
-                        CreateLog();
+                        if ((Boolean)executar) CreateLog();
                         return (Boolean)executar;
                     }).ContinueWith(r => SalvarCallback(r), TaskScheduler.FromCurrentSynchronizationContext());
                 }
