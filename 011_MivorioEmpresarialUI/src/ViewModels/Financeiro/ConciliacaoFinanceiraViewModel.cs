@@ -521,6 +521,10 @@ namespace Mivorio.Empresarial.UI.ViewModels.Financeiro
                     //define todas as strings atreladas a conta para nao haver vicios nas proximas pesquisas
                     objeto.cdContaCorrente = idRetornado;
                 }
+                else
+                {
+                    objeto.cdContaCorrente = null;
+                }
 
                 //mesmo que a conta exista no sistema, ela esta atribuida a qual empresa?
                 if (Convert.ToInt32(objeto.cdContaCorrente) == 0)
@@ -752,7 +756,7 @@ namespace Mivorio.Empresarial.UI.ViewModels.Financeiro
             listaArquivosSelecionados = itensSelecionados;
 
             //retorna o historico de apenas um unico lancamento (caso seja apenas um item selecionado)
-            if (listaArquivosSelecionados.Count == 1)
+            if (listaArquivosSelecionados != null && listaArquivosSelecionados.Count == 1)
             {
                 DadosConciliacaoFinanceiraArquivo itemSelecionado = (DadosConciliacaoFinanceiraArquivo)listaArquivosSelecionados[0];
                 dsReferenteGerarLancamento = itemSelecionado.complemento;
