@@ -403,7 +403,7 @@ namespace Mivorio.Empresarial.UI.ViewModels.TimeSheet
                 return;
             }
             // Users with neither xAlterar nor xIncluir are silently ignored.
-            if (permissoesUsuario.xAlterar || permissoesUsuario.xIncluir)
+            if (permissoesUsuario == null || permissoesUsuario.xAlterar || permissoesUsuario.xIncluir)
             {
                 if (ContemErros())
                 {
