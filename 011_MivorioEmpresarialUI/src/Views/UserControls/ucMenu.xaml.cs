@@ -357,13 +357,13 @@ namespace Mivorio.Empresarial.UI.Views.UserControls
                     ucMn.SetValue(MenuSalvarEnabledProperty, ucMn.PermissoesUsuario.xIncluir);
                     ucMn.SetValue(MenuCancelarEnabledProperty, false);
                     break;
-                // Edit mode: Excluir, Salvar and Cancelar all follow xAlterar. For example, with
-                // xAlterar false only Novo stays enabled, and with xAlterar true only Editar is
-                // off.
+                // Edit mode: Excluir follows xExcluir, and Salvar and Cancelar follow xAlterar. For
+                // example, with xAlterar and xExcluir false only Novo stays enabled, and with both
+                // true only Editar is off.
                 case TipoMenuEnum.Editar:
                     ucMn.SetValue(MenuNovoEnabledProperty, true);
                     ucMn.SetValue(MenuEditarEnabledProperty, false);
-                    ucMn.SetValue(MenuExcluirEnabledProperty, ucMn.PermissoesUsuario.xAlterar);
+                    ucMn.SetValue(MenuExcluirEnabledProperty, ucMn.PermissoesUsuario.xExcluir);
                     ucMn.SetValue(MenuSalvarEnabledProperty, ucMn.PermissoesUsuario.xAlterar);
                     ucMn.SetValue(MenuCancelarEnabledProperty, ucMn.PermissoesUsuario.xAlterar);
                     break;
@@ -403,7 +403,8 @@ namespace Mivorio.Empresarial.UI.Views.UserControls
             // for an equal value, so this callback is not entered again.
             ucMn.PermissoesUsuario = (PermissaoUsuario)e.NewValue;
 
-            ucMn.SetValue(MenuSalvarEnabledProperty, ucMn.PermissoesUsuario.xIncluir);
+            if (ucMn.PermissoesUsuario != null)
+                ucMn.SetValue(MenuSalvarEnabledProperty, ucMn.PermissoesUsuario.xIncluir);
         }
 
         #endregion Properties
