@@ -28,9 +28,11 @@ namespace Mivorio.CatalogoProdutoEan.Api
         
         private string ExecutarRequisicao(RestRequest requisicao)
         {
-            // Only the body is returned; status code and transport errors are not surfaced to
+            // Only the body is returned on success; status code and transport errors are raised to
             // callers.
             IRestResponse result = this._api.Execute(requisicao);
+            if (!result.IsSuccessful)
+                throw new HttpRequestException($"{(int)result.StatusCode} {result.StatusDescription} {result.ErrorMessage}", result.ErrorException);
             return result.Content;
         }
 
