@@ -1,4 +1,5 @@
 using RestSharp;
+using System;
 using System.Linq;
 using Mivorio.CatalogoProdutoEan.Enum;
 using Mivorio.CatalogoProdutoEan.Services;
@@ -21,7 +22,7 @@ namespace Mivorio.CatalogoProdutoEan.Api
         {
             // Barcode takes priority; description is sent only when the barcode is null or empty.
             if (string.IsNullOrEmpty(codigoBarra))
-                return string.Concat("description=", descricao);
+                return string.Concat("description=", Uri.EscapeDataString(descricao ?? string.Empty));
             else return string.Concat("codigoBarra=", codigoBarra);
         }
     }
