@@ -66,6 +66,10 @@ namespace nMivorio.Feed
             {
                 return false;
             }
+            catch (TaskCanceledException)
+            {
+                return false;
+            }
         }
     }
 }
