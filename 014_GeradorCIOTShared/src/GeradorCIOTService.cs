@@ -111,8 +111,13 @@ namespace GeradorCIOTShared
                     var doc = JsonDocument.Parse(responseBody);
                     string ciotExtraido = null;
                     
+                    // Se a resposta não for um objeto, usa a resposta direta
+                    if (doc.RootElement.ValueKind != JsonValueKind.Object)
+                    {
+                        ciotExtraido = responseBody.Trim('"');
+                    }
                     // Tenta extrair do campo dados.ciot
-                    if (doc.RootElement.TryGetProperty("dados", out var dados))
+                    else if (doc.RootElement.TryGetProperty("dados", out var dados))
                     {
                         if (dados.TryGetProperty("ciot", out var ciotProp))
                         {
@@ -138,6 +143,7 @@ namespace GeradorCIOTShared
                 else
                 {
                     Console.WriteLine($"❌ Erro: {response.StatusCode} - {responseBody}");
+                    throw new Exception($"HTTP {(int)response.StatusCode}: {responseBody}");
                 }
                 
                 return ciot;
@@ -182,8 +188,13 @@ namespace GeradorCIOTShared
                     var doc = JsonDocument.Parse(responseBody);
                     string ciotExtraido = null;
                     
+                    // Se a resposta não for um objeto, usa a resposta direta
+                    if (doc.RootElement.ValueKind != JsonValueKind.Object)
+                    {
+                        ciotExtraido = responseBody.Trim('"');
+                    }
                     // Tenta extrair do campo dados.ciot
-                    if (doc.RootElement.TryGetProperty("dados", out var dados))
+                    else if (doc.RootElement.TryGetProperty("dados", out var dados))
                     {
                         if (dados.TryGetProperty("ciot", out var ciotProp))
                         {
