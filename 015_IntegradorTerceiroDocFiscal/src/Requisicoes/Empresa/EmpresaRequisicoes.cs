@@ -196,7 +196,7 @@ namespace IntegradorTerceiroDocFiscal.Requisicoes.Empresa
 		{
 			// Targets the verify sub-route under the company's webhook with no body. The outcome
 			// comes back in the returned RetornoDTo.
-			return _restService.Delete("empresa/{" + cnpj + "}/webhook/verify");
+			return _restService.Get("empresa/{" + cnpj + "}/webhook/verify");
 		}
 	}
 }
