@@ -89,7 +89,7 @@ namespace IntegradorTerceiroDocFiscal.Requisicoes.Empresa
 		{
 			// The route's cnpj is read from logotipo.cnpj, so the DTO names its own target
 			// company. A null logotipo throws NullReferenceException before any request.
-			return _restService.Post("empresa/{" + logotipo.cnpj + "}/logotipo", logotipo);
+			return _restService.Post("empresa/" + logotipo.cnpj + "/logotipo", logotipo);
 		}
 
 		/// <summary>
@@ -99,7 +99,7 @@ namespace IntegradorTerceiroDocFiscal.Requisicoes.Empresa
 		public RetornoDTo DeletarLogotipo(string cnpj)
 		{
 			// Takes the cnpj directly because this request has no body to carry it.
-			return _restService.Delete("empresa/{" + cnpj + "}/logotipo");
+			return _restService.Delete("empresa/" + cnpj + "/logotipo");
 		}
 
 		/// <summary>
@@ -133,7 +133,7 @@ namespace IntegradorTerceiroDocFiscal.Requisicoes.Empresa
 		{
 			// The company is chosen only by the cnpj in the route; nothing in the webhook body
 			// selects it.
-			return _restService.Post("empresa/{" + cnpj + "}/webhook", webhook);
+			return _restService.Post("empresa/" + cnpj + "/webhook", webhook);
 		}
 
 		/// <summary>
@@ -144,7 +144,7 @@ namespace IntegradorTerceiroDocFiscal.Requisicoes.Empresa
 		{
 			// Read-only lookup keyed by the same route segment that CadastrarWebHook and
 			// RemoverWebHook use.
-			return _restService.Get("empresa/{" + cnpj + "}/webhook");
+			return _restService.Get("empresa/" + cnpj + "/webhook");
 		}
 
 
@@ -175,7 +175,7 @@ namespace IntegradorTerceiroDocFiscal.Requisicoes.Empresa
 		{
 			// Sends the whole WebhookEmpresa with PUT, while AlterarEmpresa uses PATCH for company
 			// data.
-			return _restService.Put("empresa/{" + cnpj + "}/webhook?", webhook);
+			return _restService.Put("empresa/" + cnpj + "/webhook?", webhook);
 		}
 
 		/// <summary>
@@ -185,7 +185,7 @@ namespace IntegradorTerceiroDocFiscal.Requisicoes.Empresa
 		{
 			// No body is sent. The registration notes make removal the step before registering a
 			// changed webhook.
-			return _restService.Delete("empresa/{" + cnpj + "}/webhook");
+			return _restService.Delete("empresa/" + cnpj + "/webhook");
 		}
 
 		/// <summary>
@@ -196,7 +196,7 @@ namespace IntegradorTerceiroDocFiscal.Requisicoes.Empresa
 		{
 			// Targets the verify sub-route under the company's webhook with no body. The outcome
 			// comes back in the returned RetornoDTo.
-			return _restService.Get("empresa/{" + cnpj + "}/webhook/verify");
+			return _restService.Get("empresa/" + cnpj + "/webhook/verify");
 		}
 	}
 }

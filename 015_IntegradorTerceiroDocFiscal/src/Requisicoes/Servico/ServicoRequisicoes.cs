@@ -18,14 +18,14 @@ namespace IntegradorTerceiroDocFiscal.Requisicoes.Servico
 
 		public RetornoDTo Consultar(string idServico)
 		{
-			return _restService.Get("nfse/servico/{" + idServico + "}");
+			return _restService.Get("nfse/servico/" + idServico);
 		}
 
 		public RetornoDTo Alterar(string idServico)
 		{
 			// The PATCH is sent with a null body, so idServico is the only input this method
 			// carries.
-			return _restService.Patch("nfse/servico/{" + idServico + "}", null);
+			return _restService.Patch("nfse/servico/" + idServico, null);
 		}
 	}
 }
