@@ -36,9 +36,7 @@ namespace Mivorio.Empresarial.Common.EstruturaBaseApi
 
         private void DefinirProtocolosTlsSsl()
         {
-            ServicePointManager.SecurityProtocol = SecurityProtocolType.Ssl3
-                              | SecurityProtocolType.Tls
-                              | SecurityProtocolType.Tls11
+            ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls11
                               | SecurityProtocolType.Tls12;
 
             ServicePointManager.Expect100Continue = true;
