@@ -12,13 +12,13 @@ namespace Mivorio.ArquivosBancarios.Bancos.Inter.Entidade
     public class RegistroDetalheInterCnab400: IRegistroExpressao
     {
         /// <summary>
-        /// Positions 0 to 0 take the first character of the line. TipoInscricaoEmpresa (0 to 1)
-        /// reads that same character.
+        /// Positions 0 to 0 take the first character of the line. TipoInscricaoEmpresa (1 to 2)
+        /// reads the two characters after it.
         /// </summary>
         [DadoTexto(Indice = 1, PosicaoInicial = 0, PosicaoFinal = 0)]
         public string IdentificacaoRegistro { get; set; }
 
-        [DadoTexto(Indice = 2, PosicaoInicial = 0, PosicaoFinal = 1)]
+        [DadoTexto(Indice = 2, PosicaoInicial = 1, PosicaoFinal = 2)]
         public string TipoInscricaoEmpresa { get; set; }
 
         [DadoTexto(Indice = 3, PosicaoInicial = 3, PosicaoFinal = 17)]
@@ -91,10 +91,10 @@ namespace Mivorio.ArquivosBancarios.Bancos.Inter.Entidade
         public decimal ValorPago { get; set; }
 
         /// <summary>
-        /// Nullable, so a credit date may be absent on a line. The range 172 to 178 is seven
-        /// characters, one more than the ddMMyy pattern has.
+        /// Nullable, so a credit date may be absent on a line. The range 172 to 177 is six
+        /// characters, as many as the ddMMyy pattern has.
         /// </summary>
-        [DadoData(Indice = 22, PosicaoInicial = 172, PosicaoFinal = 178, FormatoData = "ddMMyy")]
+        [DadoData(Indice = 22, PosicaoInicial = 172, PosicaoFinal = 177, FormatoData = "ddMMyy")]
         public DateTime? DataCredito { get; set; }
 
         [DadoTexto(Indice = 23, PosicaoInicial = 177, PosicaoFinal = 180)]
