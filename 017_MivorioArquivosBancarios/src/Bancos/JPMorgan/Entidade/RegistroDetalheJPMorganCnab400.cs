@@ -53,7 +53,7 @@ namespace Mivorio.ArquivosBancarios.Bancos.JPMorgan.Entidade
         [DadoTexto(PosicaoInicial = 97, PosicaoFinal = 107)]
         public string Brancos3 { get; set; }
 
-        [DadoNumerico(PosicaoInicial = 106, PosicaoFinal = 109)]
+        [DadoNumerico(PosicaoInicial = 108, PosicaoFinal = 109)]
         public int CodigoOcorrencia { get; set; }
 
         [DadoData(PosicaoInicial = 110, PosicaoFinal = 115, FormatoData = "ddMMyy")]
