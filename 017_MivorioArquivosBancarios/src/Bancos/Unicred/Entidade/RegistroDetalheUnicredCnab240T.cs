@@ -34,7 +34,7 @@ namespace Mivorio.ArquivosBancarios.Bancos.Unicred.Entidade
         [DadoNumerico(PosicaoInicial = 38, PosicaoFinal = 55)]
         public long NossoNumero { get; set; }
         
-        [DadoNumerico(PosicaoInicial = 55, PosicaoFinal = 56)]
+        [DadoNumerico(PosicaoInicial = 56, PosicaoFinal = 56)]
         public int DigitoVerificadorNossoNumero { get; set; }
 
         [DadoTexto(PosicaoInicial = 58, PosicaoFinal = 72)]
