@@ -51,7 +51,7 @@ namespace Mivorio.FormBase
                 if (control is ListBox)
                 {
                     for (int i = 0; i < (control as ListBox).Items.Count; i++)
-                        (control as ListBox).SetSelected(i, true);
+                        (control as ListBox).SetSelected(i, false);
                     return;
                 }
 
