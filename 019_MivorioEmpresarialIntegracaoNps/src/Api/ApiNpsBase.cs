@@ -20,9 +20,9 @@ namespace Mivorio.Empresarial.IntegracaoNps.Api
             {
                 IRestResponse retorno = _api.Execute(requisicao);
 
-                // Only 404 and 503 count as connection failures; any other status, including other
+                // Transport errors, 404 and 503 count as connection failures; any other status, including other
                 // errors, returns its body for the caller to deserialize.
-                if (retorno.StatusCode == HttpStatusCode.NotFound || retorno.StatusCode == HttpStatusCode.ServiceUnavailable)
+                if (retorno.ErrorException != null || retorno.StatusCode == HttpStatusCode.NotFound || retorno.StatusCode == HttpStatusCode.ServiceUnavailable)
                     throw new ApiExcecao("Não foi possível realizar a conexão com a api Nps");
 
                 return retorno.Content;
