@@ -97,9 +97,8 @@ namespace Mivorio.Empresarial.IntegracaoTalroLix
 
             SignaturePolicyId signaturePolicyId = new SignaturePolicyId(policyOid, parameters, policyQualifierIds);
             signedAttributes.Add(new Org.BouncyCastle.Asn1.Cms.Attribute(new DerObjectIdentifier("1.2.840.113549.1.9.16.2.15"), new DerSet(signaturePolicyId)));
-            // The certificate hash here uses HMACSHA256 with a random key created per call, so the
-            // value differs on every call even for the same certificate.
-            signedAttributes.Add(new Org.BouncyCastle.Asn1.Cms.Attribute(new DerObjectIdentifier("1.2.840.113549.1.9.16.2.47"), new DerSet(new EssCertIDv2(new HMACSHA256().ComputeHash(certificado.GetEncoded())))));
+            // The certificate hash here is the SHA-256 digest of the encoded certificate.
+            signedAttributes.Add(new Org.BouncyCastle.Asn1.Cms.Attribute(new DerObjectIdentifier("1.2.840.113549.1.9.16.2.47"), new DerSet(new EssCertIDv2(new SHA256Managed().ComputeHash(certificado.GetEncoded())))));
             cmsGenerator.AddCertificates(certStore);
             // Passing true keeps the content inside the CMS structure, which is what makes it
             // implicit CAdES.
