@@ -68,14 +68,14 @@ namespace VelmeZa
         /// </summary>
         public INotificationHandle ConsultaRegistroXml(DateTime dataInicio, DateTime dataFinal, string cnpj, DocFiscais docFiscal)
         {
+            _notification.Value.ClearNotification();
             if (!ValidatingValues.IsCpfOrCnpj(cnpj)) _notification.Value.AddNotificationFailure("Erro", "CNPJ ou CPF inválido.");
             if (!ValidatingValues.ExistingValue(dataInicio)) _notification.Value.AddNotificationFailure("Erro", "Data inicial inválida.");
             if (!ValidatingValues.ExistingValue(dataFinal)) _notification.Value.AddNotificationFailure("Erro", "Data final inválida.");
             // Equal dates pass, so a single-day range is allowed.
             if (dataInicio > dataFinal) _notification.Value.AddNotificationFailure("Erro", "Período inicial é maior que o final.");
 
-            // The service call is skipped when any failure is present, including one already held
-            // by the notification before this call.
+            // The service call is skipped when any of the checks above fails for this call.
             if (_notification.Value.ExistingFailure)
                 return _notification.Value;
 
@@ -89,6 +89,7 @@ namespace VelmeZa
         /// </summary>
         public INotificationHandle InserirAnexoDocumento(IReadOnlyCollection<byte[]> files)
         {
+            _notification.Value.ClearNotification();
             if (!ValidatingValues.ExistingValue(files)) _notification.Value.AddNotificationFailure("Erro", "A coleção de arquivos não pode ser nula.");
 
             if (_notification.Value.ExistingFailure)
@@ -102,6 +103,7 @@ namespace VelmeZa
         /// </summary>
         public INotificationHandle ConsultarUsuarioEmpresa(string email)
         {
+            _notification.Value.ClearNotification();
             if (!ValidatingValues.IsValidEmail(email)) _notification.Value.AddNotificationFailure("Eroo", "E-mail não é válido.");
 
             if (_notification.Value.ExistingFailure)
@@ -115,6 +117,7 @@ namespace VelmeZa
         /// </summary>
         public INotificationHandle ConsultarUsuarioCliente(string email)
         {
+            _notification.Value.ClearNotification();
             if (!ValidatingValues.IsValidEmail(email)) _notification.Value.AddNotificationFailure("Eroo", "E-mail não é válido.");
 
             if (_notification.Value.ExistingFailure)
@@ -133,6 +136,7 @@ namespace VelmeZa
         /// </summary>
         public INotificationHandle CadastrarDocumento(CadastrarDocumentoDto cadastrarDocumento)
         {
+            _notification.Value.ClearNotification();
             if (!ValidatingValues.ExistingValue(cadastrarDocumento.Assunto)) _notification.Value.AddNotificationFailure("Erro", "Assunto é obrigatório.");
             if (cadastrarDocumento.Empresas == null || !cadastrarDocumento.Empresas.Any()) _notification.Value.AddNotificationFailure("Erro", "É obrigatório informar ao menos uma empresa.");
             // Null-guarded so that a missing Empresas list reports only the failure from the line
@@ -159,6 +163,7 @@ namespace VelmeZa
         /// </summary>
         public INotificationHandle CadastrarDocumentoComAnexo(CadastrarDocumentoComAnexoDto cadastrarDocumento)
         {
+            _notification.Value.ClearNotification();
             if (!ValidatingValues.ExistingValue(cadastrarDocumento.Assunto)) _notification.Value.AddNotificationFailure("Erro", "Assunto é obrigatório.");
             if (cadastrarDocumento.Empresas == null || !cadastrarDocumento.Empresas.Any()) _notification.Value.AddNotificationFailure("Erro", "É obrigatório informar ao menos uma empresa.");
             if (cadastrarDocumento.Empresas != null && cadastrarDocumento.Empresas.Any(x => x.EmpresaId <= 0)) _notification.Value.AddNotificationFailure("Erro", "O código da empresa deve ser um número positivo.");
