@@ -95,6 +95,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
                 CargaPesoBruto = decimal.Parse(value.Insert(value.Length - 5, ","), new CultureInfo("pt-BR"));
             }
         }
+        [XmlIgnore]
         public decimal CargaPesoBruto { get; set; }
         [XmlElement(ElementName = "cargaPesoLiquido")]
         public string CargaPesoLiquidoFormatt
