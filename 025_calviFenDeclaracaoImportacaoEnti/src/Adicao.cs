@@ -63,12 +63,10 @@ namespace calviFen.DeclaracaoImportacao.Entities
             {
                 // The getter writes the decimal in pt-BR and then removes the comma. The default
                 // ToString format adds no group separators, so only the decimal comma is removed.
-                // The digit count after the point comes from the decimal's own scale, not from the
-                // implied places. A value parsed from XML keeps its scale and round-trips, for
-                // example 15.00 gives "1500". A value assigned in code as 15m gives "15", which
-                // the setter would read back as 0.15. Zeros lost by the setter's parse are not
-                // restored either: "001500" is written back as "1500".
-                return CofinsAliquotaAdValorem.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                // The digit count after the point is fixed at the implied places, so a value
+                // parsed from XML round-trips and 15m and 15.00 both give "1500". Zeros lost by
+                // the setter's parse are not restored: "001500" is written back as "1500".
+                return CofinsAliquotaAdValorem.ToString("0.00", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             set { CofinsAliquotaAdValorem = decimal.Parse(value.Insert(value.Length - 2, ","), CultureInfo.CreateSpecificCulture("pt-BR")); }
         }
@@ -87,7 +85,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                return CofinsAliquotaEspecificaValor.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return CofinsAliquotaEspecificaValor.ToString("0.00", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             set { CofinsAliquotaEspecificaValor = decimal.Parse(value.Insert(value.Length - 2, ","), CultureInfo.CreateSpecificCulture("pt-BR")); }
         }
@@ -102,7 +100,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                return CofinsAliquotaValorDevido.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return CofinsAliquotaValorDevido.ToString("0.00", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             set { CofinsAliquotaValorDevido = decimal.Parse(value.Insert(value.Length - 2, ","), CultureInfo.CreateSpecificCulture("pt-BR")); }
         }
@@ -114,7 +112,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                return CofinsAliquotaValorRecolher.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return CofinsAliquotaValorRecolher.ToString("0.00", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             set { CofinsAliquotaValorRecolher = decimal.Parse(value.Insert(value.Length - 2, ","), CultureInfo.CreateSpecificCulture("pt-BR")); }
         }
@@ -144,7 +142,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                return CondicaoVendaValorMoeda.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return CondicaoVendaValorMoeda.ToString("0.00", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             set { CondicaoVendaValorMoeda = decimal.Parse(value.Insert(value.Length - 2, ","), CultureInfo.CreateSpecificCulture("pt-BR")); }
         }
@@ -156,7 +154,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                return CondicaoVendaValorReais.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return CondicaoVendaValorReais.ToString("0.00", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             set { CondicaoVendaValorReais = decimal.Parse(value.Insert(value.Length - 2, ","), CultureInfo.CreateSpecificCulture("pt-BR")); }
         }
@@ -191,7 +189,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                return DadosCambiaisValorRealCambio.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return DadosCambiaisValorRealCambio.ToString("0.00000", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             // The offset here is 5, not 2. Changing it shifts the decimal point for every value
             // read from the XML.
@@ -229,15 +227,14 @@ namespace calviFen.DeclaracaoImportacao.Entities
 
         /// <summary>
         /// This value uses five implied places, read the same way as the exchange value above. For
-        /// example, "000000001000" is 0.01000. Assign values with five decimal places, such as
-        /// 12.50000m, so that the getter writes the same digit count back.
+        /// example, "000000001000" is 0.01000. The getter always writes five decimal places back.
         /// </summary>
         [XmlElement(ElementName = "dadosMercadoriaMedidaEstatisticaQuantidade")]
         public string DadosMercadoriaMedidaEstatisticaQuantidadeFormatt
         {
             get
             {
-                return DadosMercadoriaMedidaEstatisticaQuantidade.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return DadosMercadoriaMedidaEstatisticaQuantidade.ToString("0.00000", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             // The offset here is 5. The string needs at least five characters.
             set { DadosMercadoriaMedidaEstatisticaQuantidade = decimal.Parse(value.Insert(value.Length - 5, ","), CultureInfo.CreateSpecificCulture("pt-BR")); }
@@ -259,7 +256,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                return DadosMercadoriaPesoLiquido.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return DadosMercadoriaPesoLiquido.ToString("0.00000", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             // The offset here is 5, the same as the statistical quantity above.
             set { DadosMercadoriaPesoLiquido = decimal.Parse(value.Insert(value.Length - 5, ","), CultureInfo.CreateSpecificCulture("pt-BR")); }
@@ -272,7 +269,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                return DcrCoeficienteReducao.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return DcrCoeficienteReducao.ToString("0.00", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             set { DcrCoeficienteReducao = decimal.Parse(value.Insert(value.Length - 2, ","), CultureInfo.CreateSpecificCulture("pt-BR")); }
         }
@@ -287,7 +284,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                return DcrValorDevido.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return DcrValorDevido.ToString("0.00", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             set { DcrValorDevido = decimal.Parse(value.Insert(value.Length - 2, ","), CultureInfo.CreateSpecificCulture("pt-BR")); }
         }
@@ -299,7 +296,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                return DcrValorDolar.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return DcrValorDolar.ToString("0.00", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             set { DcrValorDolar = decimal.Parse(value.Insert(value.Length - 2, ","), CultureInfo.CreateSpecificCulture("pt-BR")); }
         }
@@ -311,7 +308,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                return DcrValorReal.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return DcrValorReal.ToString("0.00", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             set { DcrValorReal = decimal.Parse(value.Insert(value.Length - 2, ","), CultureInfo.CreateSpecificCulture("pt-BR")); }
         }
@@ -323,7 +320,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                return DcrValorRecolher.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return DcrValorRecolher.ToString("0.00", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             set { DcrValorRecolher = decimal.Parse(value.Insert(value.Length - 2, ","), CultureInfo.CreateSpecificCulture("pt-BR")); }
         }
@@ -414,7 +411,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                return FreteValorMoedaNegociada.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return FreteValorMoedaNegociada.ToString("0.00", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             set { FreteValorMoedaNegociada = decimal.Parse(value.Insert(value.Length - 2, ","), CultureInfo.CreateSpecificCulture("pt-BR")); }
         }
@@ -426,7 +423,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                return FreteValorReais.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return FreteValorReais.ToString("0.00", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             set { FreteValorReais = decimal.Parse(value.Insert(value.Length - 2, ","), CultureInfo.CreateSpecificCulture("pt-BR")); }
         }
@@ -468,7 +465,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                return IiAliquotaAdValorem.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return IiAliquotaAdValorem.ToString("0.00", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             set { IiAliquotaAdValorem = decimal.Parse(value.Insert(value.Length - 2, ","), CultureInfo.CreateSpecificCulture("pt-BR")); }
         }
@@ -480,7 +477,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                return IiAliquotaPercentualReducao.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return IiAliquotaPercentualReducao.ToString("0.00", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             set { IiAliquotaPercentualReducao = decimal.Parse(value.Insert(value.Length - 2, ","), CultureInfo.CreateSpecificCulture("pt-BR")); }
         }
@@ -492,7 +489,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                return IiAliquotaReduzida.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return IiAliquotaReduzida.ToString("0.00", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             set { IiAliquotaReduzida = decimal.Parse(value.Insert(value.Length - 2, ","), CultureInfo.CreateSpecificCulture("pt-BR")); }
         }
@@ -504,7 +501,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                return IiAliquotaValorCalculado.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return IiAliquotaValorCalculado.ToString("0.00", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             set { IiAliquotaValorCalculado = decimal.Parse(value.Insert(value.Length - 2, ","), CultureInfo.CreateSpecificCulture("pt-BR")); }
         }
@@ -516,7 +513,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                return IiAliquotaValorDevido.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return IiAliquotaValorDevido.ToString("0.00", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             set { IiAliquotaValorDevido = decimal.Parse(value.Insert(value.Length - 2, ","), CultureInfo.CreateSpecificCulture("pt-BR")); }
         }
@@ -528,7 +525,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                return IiAliquotaValorRecolher.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return IiAliquotaValorRecolher.ToString("0.00", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             set { IiAliquotaValorRecolher = decimal.Parse(value.Insert(value.Length - 2, ","), CultureInfo.CreateSpecificCulture("pt-BR")); }
         }
@@ -540,7 +537,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                return IiAliquotaValorReduzido.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return IiAliquotaValorReduzido.ToString("0.00", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             set { IiAliquotaValorReduzido = decimal.Parse(value.Insert(value.Length - 2, ","), CultureInfo.CreateSpecificCulture("pt-BR")); }
         }
@@ -551,7 +548,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                return IiBaseCalculo.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return IiBaseCalculo.ToString("0.00", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             set { IiBaseCalculo = decimal.Parse(value.Insert(value.Length - 2, ","), CultureInfo.CreateSpecificCulture("pt-BR")); }
         }
@@ -575,7 +572,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                return IpiAliquotaAdValorem.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return IpiAliquotaAdValorem.ToString("0.00", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             set { IpiAliquotaAdValorem = decimal.Parse(value.Insert(value.Length - 2, ","), CultureInfo.CreateSpecificCulture("pt-BR")); }
         }
@@ -602,7 +599,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                return IpiAliquotaReduzida.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return IpiAliquotaReduzida.ToString("0.00", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             set { IpiAliquotaReduzida = decimal.Parse(value.Insert(value.Length - 2, ","), CultureInfo.CreateSpecificCulture("pt-BR")); }
         }
@@ -614,7 +611,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                return IpiAliquotaValorDevido.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return IpiAliquotaValorDevido.ToString("0.00", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             set { IpiAliquotaValorDevido = decimal.Parse(value.Insert(value.Length - 2, ","), CultureInfo.CreateSpecificCulture("pt-BR")); }
         }
@@ -626,7 +623,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                return IpiAliquotaValorRecolher.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return IpiAliquotaValorRecolher.ToString("0.00", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             set { IpiAliquotaValorRecolher = decimal.Parse(value.Insert(value.Length - 2, ","), CultureInfo.CreateSpecificCulture("pt-BR")); }
         }
@@ -689,7 +686,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                return PisCofinsBaseCalculoPercentualReducao.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return PisCofinsBaseCalculoPercentualReducao.ToString("0.00", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             set { PisCofinsBaseCalculoPercentualReducao = decimal.Parse(value.Insert(value.Length - 2, ","), CultureInfo.CreateSpecificCulture("pt-BR")); }
         }
@@ -701,7 +698,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                return PisCofinsBaseCalculoValor.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return PisCofinsBaseCalculoValor.ToString("0.00", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             set { PisCofinsBaseCalculoValor = decimal.Parse(value.Insert(value.Length - 2, ","), CultureInfo.CreateSpecificCulture("pt-BR")); }
         }
@@ -722,7 +719,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                return PisPasepAliquotaAdValorem.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return PisPasepAliquotaAdValorem.ToString("0.00", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             set { PisPasepAliquotaAdValorem = decimal.Parse(value.Insert(value.Length - 2, ","), CultureInfo.CreateSpecificCulture("pt-BR")); }
         }
@@ -737,7 +734,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                return PisPasepAliquotaEspecificaValor.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return PisPasepAliquotaEspecificaValor.ToString("0.00", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             set { PisPasepAliquotaEspecificaValor = decimal.Parse(value.Insert(value.Length - 2, ","), CultureInfo.CreateSpecificCulture("pt-BR")); }
         }
@@ -749,7 +746,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                return PisPasepAliquotaReduzida.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return PisPasepAliquotaReduzida.ToString("0.00", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             set { PisPasepAliquotaReduzida = decimal.Parse(value.Insert(value.Length - 2, ","), CultureInfo.CreateSpecificCulture("pt-BR")); }
         }
@@ -761,7 +758,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                return PisPasepAliquotaValorDevido.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return PisPasepAliquotaValorDevido.ToString("0.00", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             set { PisPasepAliquotaValorDevido = decimal.Parse(value.Insert(value.Length - 2, ","), CultureInfo.CreateSpecificCulture("pt-BR")); }
         }
@@ -773,7 +770,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                return PisPasepAliquotaValorRecolher.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return PisPasepAliquotaValorRecolher.ToString("0.00", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             set { PisPasepAliquotaValorRecolher = decimal.Parse(value.Insert(value.Length - 2, ","), CultureInfo.CreateSpecificCulture("pt-BR")); }
         }
@@ -791,7 +788,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                return SeguroValorMoedaNegociada.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return SeguroValorMoedaNegociada.ToString("0.00", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             set { SeguroValorMoedaNegociada = decimal.Parse(value.Insert(value.Length - 2, ","), CultureInfo.CreateSpecificCulture("pt-BR")); }
         }
@@ -803,7 +800,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                return SeguroValorReais.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return SeguroValorReais.ToString("0.00", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             set { SeguroValorReais = decimal.Parse(value.Insert(value.Length - 2, ","), CultureInfo.CreateSpecificCulture("pt-BR")); }
         }
@@ -818,7 +815,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                return ValorMultaARecolher.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return ValorMultaARecolher.ToString("0.00", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             set { ValorMultaARecolher = decimal.Parse(value.Insert(value.Length - 2, ","), CultureInfo.CreateSpecificCulture("pt-BR")); }
         }
@@ -830,7 +827,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                return ValorMultaARecolherAjustado.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return ValorMultaARecolherAjustado.ToString("0.00", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             set { ValorMultaARecolherAjustado = decimal.Parse(value.Insert(value.Length - 2, ","), CultureInfo.CreateSpecificCulture("pt-BR")); }
         }
@@ -842,7 +839,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                return ValorReaisFreteInternacional.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return ValorReaisFreteInternacional.ToString("0.00", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             set { ValorReaisFreteInternacional = decimal.Parse(value.Insert(value.Length - 2, ","), CultureInfo.CreateSpecificCulture("pt-BR")); }
         }
@@ -854,7 +851,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                return ValorReaisSeguroInternacional.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return ValorReaisSeguroInternacional.ToString("0.00", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             set { ValorReaisSeguroInternacional = decimal.Parse(value.Insert(value.Length - 2, ","), CultureInfo.CreateSpecificCulture("pt-BR")); }
         }
@@ -870,7 +867,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                return ValorTotalCondicaoVenda.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return ValorTotalCondicaoVenda.ToString("0.0000000", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             // The offset here is 7, unlike the 2 used for the other money values.
             set { ValorTotalCondicaoVenda = decimal.Parse(value.Insert(value.Length - 7, ","), CultureInfo.CreateSpecificCulture("pt-BR")); }
@@ -891,7 +888,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                return PercentualFcpIcms.ToString(CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
+                return PercentualFcpIcms.ToString("0.0000000", CultureInfo.CreateSpecificCulture("pt-BR")).Replace(",", "");
             }
             // Setting this property directly needs at least seven characters. For example,
             // "0012345678" is 123.45678.

@@ -83,10 +83,9 @@ namespace calviFen.DeclaracaoImportacao.Entities
         {
             get
             {
-                // The pt-BR comma is stripped to give back bare digits. The number of digits
-                // written follows the decimal's scale. A value parsed from XML keeps five places,
-                // so 12.34567 writes "1234567".
-                return CargaPesoBruto.ToString(new CultureInfo("pt-BR")).Replace(",", "");
+                // The pt-BR comma is stripped to give back bare digits. Five decimal places are
+                // always written, so 12.34567 writes "1234567" and 12m writes "1200000".
+                return CargaPesoBruto.ToString("0.00000", new CultureInfo("pt-BR")).Replace(",", "");
             }
             set
             {
@@ -101,7 +100,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         public string CargaPesoLiquidoFormatt
         {
             // Same digit layout as the gross weight: five implied decimals.
-            get { return CargaPesoLiquido.ToString(new CultureInfo("pt-BR")).Replace(",", ""); }
+            get { return CargaPesoLiquido.ToString("0.00000", new CultureInfo("pt-BR")).Replace(",", ""); }
             set
             {
                 // For example "500000" becomes "5,00000", which is 5.00000.
@@ -220,7 +219,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         [XmlElement(ElementName = "freteCollect")]
         public string FreteCollectFormatt
         {
-            get { return FreteCollect.ToString(new CultureInfo("pt-BR")).Replace(",", ""); }
+            get { return FreteCollect.ToString("0.00", new CultureInfo("pt-BR")).Replace(",", ""); }
             set
             {
                 // A parse failure throws here, unlike the date setters. A null or one-character
@@ -243,7 +242,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         [XmlElement(ElementName = "fretePrepaid")]
         public string FretePrepaidFormatt
         {
-            get { return FretePrepaid.ToString(new CultureInfo("pt-BR")).Replace(",", ""); }
+            get { return FretePrepaid.ToString("0.00", new CultureInfo("pt-BR")).Replace(",", ""); }
             set
             {
                 FretePrepaid = decimal.Parse(value.Insert(value.Length - 2, ","), new CultureInfo("pt-BR"));
@@ -253,13 +252,12 @@ namespace calviFen.DeclaracaoImportacao.Entities
         [XmlIgnore]
         public decimal FretePrepaid { get; set; }
         /// <summary>
-        /// Two implied decimals. The written digit count follows the decimal's scale, not a fixed
-        /// width.
+        /// Two implied decimals, always written; the total width is not fixed.
         /// </summary>
         [XmlElement(ElementName = "freteTotalDolares")]
         public string FreteTotalDolaresFormatt
         {
-            get { return FreteTotalDolares.ToString(new CultureInfo("pt-BR")).Replace(",", ""); }
+            get { return FreteTotalDolares.ToString("0.00", new CultureInfo("pt-BR")).Replace(",", ""); }
             set
             {
                 FreteTotalDolares = decimal.Parse(value.Insert(value.Length - 2, ","), new CultureInfo("pt-BR"));
@@ -274,7 +272,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         [XmlElement(ElementName = "freteTotalMoeda")]
         public string FreteTotalMoedaFormatt
         {
-            get { return FreteTotalMoeda.ToString(new CultureInfo("pt-BR")).Replace(",", ""); }
+            get { return FreteTotalMoeda.ToString("0.00", new CultureInfo("pt-BR")).Replace(",", ""); }
             set
             {
                 FreteTotalMoeda = decimal.Parse(value.Insert(value.Length - 2, ","), new CultureInfo("pt-BR"));
@@ -289,7 +287,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         [XmlElement(ElementName = "freteTotalReais")]
         public string FreteTotalReaisFormatt
         {
-            get { return FreteTotalReais.ToString(new CultureInfo("pt-BR")).Replace(",", ""); }
+            get { return FreteTotalReais.ToString("0.00", new CultureInfo("pt-BR")).Replace(",", ""); }
             set
             {
                 FreteTotalReais = decimal.Parse(value.Insert(value.Length - 2, ","), new CultureInfo("pt-BR"));
@@ -334,7 +332,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         [XmlElement(ElementName = "localDescargaTotalDolares")]
         public string LocalDescargaTotalDolaresFormatt
         {
-            get { return LocalDescargaTotalDolares.ToString(new CultureInfo("pt-BR")).Replace(",", ""); }
+            get { return LocalDescargaTotalDolares.ToString("0.00", new CultureInfo("pt-BR")).Replace(",", ""); }
             set
             {
                 LocalDescargaTotalDolares = decimal.Parse(value.Insert(value.Length - 2, ","), new CultureInfo("pt-BR"));
@@ -346,7 +344,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         [XmlElement(ElementName = "localDescargaTotalReais")]
         public string LocalDescargaTotalReaisFormatt
         {
-            get { return LocalDescargaTotalReais.ToString(new CultureInfo("pt-BR")).Replace(",", ""); }
+            get { return LocalDescargaTotalReais.ToString("0.00", new CultureInfo("pt-BR")).Replace(",", ""); }
             set
             {
                 LocalDescargaTotalReais = decimal.Parse(value.Insert(value.Length - 2, ","), new CultureInfo("pt-BR"));
@@ -358,7 +356,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         [XmlElement(ElementName = "localEmbarqueTotalDolares")]
         public string LocalEmbarqueTotalDolaresFormatt
         {
-            get { return LocalEmbarqueTotalDolares.ToString(new CultureInfo("pt-BR")).Replace(",", ""); }
+            get { return LocalEmbarqueTotalDolares.ToString("0.00", new CultureInfo("pt-BR")).Replace(",", ""); }
             set
             {
                 LocalEmbarqueTotalDolares = decimal.Parse(value.Insert(value.Length - 2, ","), new CultureInfo("pt-BR"));
@@ -370,7 +368,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         [XmlElement(ElementName = "localEmbarqueTotalReais")]
         public string LocalEmbarqueTotalReaisFormatt
         {
-            get { return LocalEmbarqueTotalReais.ToString(new CultureInfo("pt-BR")).Replace(",", ""); }
+            get { return LocalEmbarqueTotalReais.ToString("0.00", new CultureInfo("pt-BR")).Replace(",", ""); }
             set
             {
                 LocalEmbarqueTotalReais = decimal.Parse(value.Insert(value.Length - 2, ","), new CultureInfo("pt-BR"));
@@ -397,7 +395,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         [XmlElement(ElementName = "seguroTotalDolares")]
         public string SeguroTotalDolaresFormatt
         {
-            get { return SeguroTotalDolares.ToString(new CultureInfo("pt-BR")).Replace(",", ""); }
+            get { return SeguroTotalDolares.ToString("0.00", new CultureInfo("pt-BR")).Replace(",", ""); }
             set
             {
                 SeguroTotalDolares = decimal.Parse(value.Insert(value.Length - 2, ","), new CultureInfo("pt-BR"));
@@ -409,7 +407,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         [XmlElement(ElementName = "seguroTotalMoedaNegociada")]
         public string SeguroTotalMoedaNegociadaFormatt
         {
-            get { return SeguroTotalMoedaNegociada.ToString(new CultureInfo("pt-BR")).Replace(",", ""); }
+            get { return SeguroTotalMoedaNegociada.ToString("0.00", new CultureInfo("pt-BR")).Replace(",", ""); }
             set
             {
                 SeguroTotalMoedaNegociada = decimal.Parse(value.Insert(value.Length - 2, ","), new CultureInfo("pt-BR"));
@@ -421,7 +419,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         [XmlElement(ElementName = "seguroTotalReais")]
         public string SeguroTotalReaisFormatt
         {
-            get { return SeguroTotalReais.ToString(new CultureInfo("pt-BR")).Replace(",", ""); }
+            get { return SeguroTotalReais.ToString("0.00", new CultureInfo("pt-BR")).Replace(",", ""); }
             set
             {
                 SeguroTotalReais = decimal.Parse(value.Insert(value.Length - 2, ","), new CultureInfo("pt-BR"));
@@ -450,7 +448,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         [XmlElement(ElementName = "valorTotalMultaARecolherAjustado")]
         public string ValorTotalMultaARecolherAjustadoFormatt
         {
-            get { return ValorTotalMultaARecolherAjustado.ToString(new CultureInfo("pt-BR")).Replace(",", ""); }
+            get { return ValorTotalMultaARecolherAjustado.ToString("0.00", new CultureInfo("pt-BR")).Replace(",", ""); }
             set
             {
                 ValorTotalMultaARecolherAjustado = decimal.Parse(value.Insert(value.Length - 2, ","), new CultureInfo("pt-BR"));

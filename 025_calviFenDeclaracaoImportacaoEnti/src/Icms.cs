@@ -79,7 +79,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
         [XmlElement(ElementName = "valorTotalIcms")]
         public string ValorTotalIcmsFormatt
         {
-            get { return ValorTotalIcms.ToString(new CultureInfo("pt-BR")).Replace(",", ""); }
+            get { return ValorTotalIcms.ToString("0.00", new CultureInfo("pt-BR")).Replace(",", ""); }
             set
             {
                 ValorTotalIcms = decimal.Parse(value.Insert(value.Length - 2, ","), new CultureInfo("pt-BR"));

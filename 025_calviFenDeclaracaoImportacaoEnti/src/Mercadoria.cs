@@ -34,7 +34,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
 		[XmlElement(ElementName = "quantidade")]
 		public string QuantidadeFormatt 
 		{
-			get { return Quantidade.ToString(new System.Globalization.CultureInfo("pt-BR")).Replace(",", ""); }
+			get { return Quantidade.ToString("0.00000", new System.Globalization.CultureInfo("pt-BR")).Replace(",", ""); }
 			// The XML digits carry five implied decimals, so "0000012345678" becomes 123,45678;
 			// input shorter than five characters throws.
 			set { Quantidade = decimal.Parse(value.Insert(value.Length - 5, ","), new System.Globalization.CultureInfo("pt-BR")); }
@@ -63,9 +63,8 @@ namespace calviFen.DeclaracaoImportacao.Entities
 		{
 			get 
 			{
-				// Only removes the comma, so the written string has as many digits after the
-				// implied point as the decimal's own scale, not a fixed seven.
-				return ValorUnitario.ToString(new System.Globalization.CultureInfo("pt-BR")).Replace(",", "");
+				// Always writes seven digits after the implied point, then removes the comma.
+				return ValorUnitario.ToString("0.0000000", new System.Globalization.CultureInfo("pt-BR")).Replace(",", "");
 			}
 		 	set 
 			{

@@ -51,7 +51,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
 		{
 			get 
 			{
-				return ValorJurosEncargos.ToString(new System.Globalization.CultureInfo("pt-BR")).Replace(",", ""); 
+				return ValorJurosEncargos.ToString("0.00", new System.Globalization.CultureInfo("pt-BR")).Replace(",", ""); 
 			}
 		 	set 
 			{
@@ -67,7 +67,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
 		[XmlElement(ElementName = "valorMulta")]
 		public string ValorMultaFormatt
 		{
-			get { return ValorMulta.ToString(new System.Globalization.CultureInfo("pt-BR")).Replace(",", ""); }
+			get { return ValorMulta.ToString("0.00", new System.Globalization.CultureInfo("pt-BR")).Replace(",", ""); }
 			set { ValorMulta = decimal.Parse(value.Insert(value.Length - 2, ","), new System.Globalization.CultureInfo("pt-BR")); }
 		}
 
@@ -77,7 +77,7 @@ namespace calviFen.DeclaracaoImportacao.Entities
 		[XmlElement(ElementName = "valorReceita")]
 		public string ValorReceitaFormatt
 		{
-			get { return ValorReceita.ToString(new System.Globalization.CultureInfo("pt-BR")).Replace(",", ""); }
+			get { return ValorReceita.ToString("0.00", new System.Globalization.CultureInfo("pt-BR")).Replace(",", ""); }
 			set { ValorReceita = decimal.Parse(value.Insert(value.Length - 2, ","), new System.Globalization.CultureInfo("pt-BR")); }
 		}
 
