@@ -596,7 +596,7 @@ namespace dalroLor_DDA.Arquivo.Banco
                         _registroJ = _registroJ + util.Preencher(_transacao.Transacao.Ocorrencia.PadRight(10, '0'), 10, false, true);
 
                         //Adiciona o valor total do lote
-                        VlTotalPagamentos = VlTotalPagamentos + _transacao.Transacao.ValorTitulo;
+                        VlTotalPagamentos = VlTotalPagamentos + _transacao.Transacao.ValorPagamento;
 
                         _segmentoJ = _segmentoJ + _registroJ + Environment.NewLine;
 

@@ -458,9 +458,9 @@ namespace dalroLor_DDA.Arquivo.Banco
                     linha += util.Preencher(seg.Transacao.CNAB, 8, false, true);
                     linha += util.Preencher(seg.Transacao.Servico.NrRegistro, 6, false, false);
 
-                    // The sum uses the title value, not the paid value. The file trailer and
+                    // The sum uses the paid value, not the title value. The file trailer and
                     // setTrailerLote both read this accumulator.
-                    VlTotalPagamentos += seg.Transacao.ValorTitulo;
+                    VlTotalPagamentos += seg.Transacao.ValorPagamento;
 
                     segmento = segmento + linha + Environment.NewLine;
                 }
@@ -510,16 +510,16 @@ namespace dalroLor_DDA.Arquivo.Banco
 
             try
             {
-                linha += util.Preencher(trailerLote.Controle.NrBanco, 3, false, false);
-                linha += util.Preencher(trailerLote.Controle.Lote, 4, false, false);
-                linha += util.Preencher(trailerLote.Controle.Registro, 1, false, false);
-                linha += util.Preencher(trailerLote.Controle.CNAB, 9, false, true);
-                linha += util.Preencher(trailerLote.TotalDoLote.QtdRegistros, 6, false, false);
-                linha += util.Preencher(trailerLote.TotalDoLote.ValorTotal, 18, false, false);
-                linha += util.Preencher(trailerLote.Zeros, 15, false, false);
-                linha += util.Preencher(trailerLote.NrAvisoDebito, 6, false, true);
-                linha += util.Preencher(trailerLote.CNAB, 165, false, true);
-                linha += util.Preencher(trailerLote.Ocorrencia, 10, false, true);
+                linha += util.Preencher(trailer.Controle.NrBanco, 3, false, false);
+                linha += util.Preencher(trailer.Controle.Lote, 4, false, false);
+                linha += util.Preencher(trailer.Controle.Registro, 1, false, false);
+                linha += util.Preencher(trailer.Controle.CNAB, 9, false, true);
+                linha += util.Preencher(trailer.TotalDoLote.QtdRegistros, 6, false, false);
+                linha += util.Preencher(trailer.TotalDoLote.ValorTotal, 18, false, false);
+                linha += util.Preencher(trailer.Zeros, 15, false, false);
+                linha += util.Preencher(trailer.NrAvisoDebito, 6, false, true);
+                linha += util.Preencher(trailer.CNAB, 165, false, true);
+                linha += util.Preencher(trailer.Ocorrencia, 10, false, true);
                 return linha;
             }
             catch (Exception ex)
@@ -589,8 +589,8 @@ namespace dalroLor_DDA.Arquivo.Banco
             {
                 trailerArquivo += util.Preencher(9, 1, false, false);
                 trailerArquivo += util.Preencher(trailer.Controle.Registro, 6, false, false);
-                // This total is VlTotalPagamentos, which adds up ValorTitulo from each J line, not
-                // ValorPagamento. It also keeps growing across calls on the same instance.
+                // This total is VlTotalPagamentos, which adds up ValorPagamento from each J line, not
+                // ValorTitulo. It also keeps growing across calls on the same instance.
                 trailerArquivo += util.Preencher(VlTotalPagamentos, 17, false, false);
                 trailerArquivo += util.Preencher(trailer.CNAB, 470, false, true);
                 trailerArquivo += util.Preencher(trailer.TotalArquivo.QtdRegistros, 6, false, false);
@@ -1016,9 +1016,9 @@ namespace dalroLor_DDA.Arquivo.Banco
 
                         segmentoN.Anexo17.nomeContribuinte = linha.Substring(57, 30).Trim(); //Nome do Contribuinte
                         segmentoN.Anexo17.dataArrecadacao = util.convertToDate(linha.Substring(87, 8), true).ToString(); //Data da Arrecadacao
-                        // Thirteen characters with the comma inserted at position 13 put the comma
-                        // at the end, so no decimal digits are split off here.
-                        segmentoN.Anexo17.valorPagamento = util.convertToDouble(linha.Substring(95, 13).Insert(13, ",")); //Valor principal
+                        // Thirteen characters with the comma inserted at position 11 split off the
+                        // last two digits as the decimals.
+                        segmentoN.Anexo17.valorPagamento = util.convertToDouble(linha.Substring(95, 13).Insert(11, ",")); //Valor principal
                         // The competence month/year starts at index 88, which is inside the
                         // collection date read just above.
                         segmentoN.Anexo17.mesAnoCompetencia = linha.Substring(88, 6); //Codigo Mes e Ano
@@ -1034,7 +1034,7 @@ namespace dalroLor_DDA.Arquivo.Banco
 
                         segmentoN.Anexo16_18.nomeContribuinte = linha.Substring(57, 30).Trim(); //Nome de Contribuinte
                         segmentoN.Anexo16_18.dataPagamento = util.convertToDate(linha.Substring(87, 8), true).ToString(); //Data do Pagamento
-                        segmentoN.Anexo16_18.valorPrincipal = util.convertToDouble(linha.Substring(95, 13).Insert(13, ",")); //Valor Principal
+                        segmentoN.Anexo16_18.valorPrincipal = util.convertToDouble(linha.Substring(95, 13).Insert(11, ",")); //Valor Principal
 
                         if (segmentoN.Anexo16_18.dataPagamento == "00/00/0000" || string.IsNullOrEmpty(segmentoN.Anexo16_18.dataPagamento))
                             continue;

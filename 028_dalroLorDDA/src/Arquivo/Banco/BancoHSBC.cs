@@ -543,9 +543,9 @@ namespace dalroLor_DDA.Arquivo.Banco
                     linhaSegmento += util.Preencher(transacao.Transacao.Ocorrencia, 15, false, true);
                     #endregion
 
-                    // Segment J adds ValorTitulo, not ValorPagamento, to the batch total.
-                    // Discounts and surcharges are therefore left out of the trailer sum.
-                    VlTotalPagamentos += transacao.Transacao.ValorTitulo;
+                    // Segment J adds ValorPagamento to the batch total, so discounts and
+                    // surcharges are included in the trailer sum.
+                    VlTotalPagamentos += transacao.Transacao.ValorPagamento;
                     retorno += linhaSegmento + Environment.NewLine;
 
                     #region criar linha Segmento O
