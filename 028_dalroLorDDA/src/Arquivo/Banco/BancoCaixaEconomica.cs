@@ -51,6 +51,8 @@ namespace dalroLor_DDA.Arquivo.Banco
         protected Layout.TrailerArquivo.clsTrailerDoArquivo trailerArquivo = new Layout.TrailerArquivo.clsTrailerDoArquivo();
         protected int layoutLote = 42;
         protected string NrRemessa = "";
+        private int NrRegistrosAntesDoLote;
+        private double VlPagamentosAntesDoLote;
 
         /// <summary>
         /// Lista de Segmentos - Retorno
@@ -148,13 +150,16 @@ namespace dalroLor_DDA.Arquivo.Banco
                 #endregion
 
                 #region SEGMENTO J & HEADER/TRAILLER DO LOTE
+                //Incremento contador de linhas header do lote
+                NrLote = NrLote + 1;
+
                 //Escrevo a linha header do lote
                 conteudo += linhaHeaderLote(LoteJ.headerLote) + System.Environment.NewLine;
 
                 conteudo += linhaDetalheSegmentoJ(LoteJ.Transacoes);
 
                 //Incremento quantidade de lotes
-                NrTotalLotes = NrTotalLotes + NrLote;
+                NrTotalLotes = NrTotalLotes + 1;
 
                 conteudo += linhaTrailerLote(LoteJ.trailerLote) + System.Environment.NewLine;
 
@@ -162,15 +167,19 @@ namespace dalroLor_DDA.Arquivo.Banco
 
                 #region SEGMENTO(ACETO BANCARIO DDA)& HEADER/TRAILLER DO LOTE
 
+                //Incremento contador de linhas header do lote
+                NrLote = NrLote + 1;
+
                 //Incremento quantidade de lotes
-                NrTotalLotes = NrTotalLotes + NrLote;
+                NrTotalLotes = NrTotalLotes + 1;
 
                 //Escrevo a linha header do lote
                 conteudo += linhaHeaderLote(loteN.HeaderLote) + System.Environment.NewLine;
 
-                // The N lines already end in a newline, so this adds an empty line, and no batch
-                // trailer follows the N batch.
-                conteudo += linhaDetalheSegmentoN(loteN.Transacoes) + System.Environment.NewLine;
+                // The N lines already end in a newline.
+                conteudo += linhaDetalheSegmentoN(loteN.Transacoes);
+
+                conteudo += linhaTrailerLote(trailerLote) + System.Environment.NewLine;
                 
                 #endregion
 
@@ -912,8 +921,10 @@ namespace dalroLor_DDA.Arquivo.Banco
             controleTrailler.Registro = 5;
             // The two extra records are the batch header and the batch trailer. For example, three
             // detail lines give 000005.
-            totalLote.QtdRegistros = NrTotalRegistros + 2;
-            totalLote.ValorTotal = VlTotalPagamentos;
+            totalLote.QtdRegistros = NrTotalRegistros - NrRegistrosAntesDoLote + 2;
+            totalLote.ValorTotal = VlTotalPagamentos - VlPagamentosAntesDoLote;
+            NrRegistrosAntesDoLote = NrTotalRegistros;
+            VlPagamentosAntesDoLote = VlTotalPagamentos;
 
             try
             {
@@ -1026,7 +1037,7 @@ namespace dalroLor_DDA.Arquivo.Banco
                     // characters throws here, and the whole read stops with only the inner message
                     // kept.
                     TipoSegmento = s.Substring(13, 1);
-                    // Only A, J, O and N lines are routed. Lines with any other letter at index
+                    // Only A, J, O, N and Z lines are routed. Lines with any other letter at index
                     // 13, such as header, trailer and B lines, are not kept.
                     switch (TipoSegmento) // Identificação do Segmento do documento/linha
                     {
@@ -1041,6 +1052,9 @@ namespace dalroLor_DDA.Arquivo.Banco
                             break;
                         case "N":
                             lstSegmentoN.Add(s);
+                            break;
+                        case "Z":
+                            lstSegmentoZ.Add(s);
                             break;
                     }
                 }
@@ -1326,9 +1340,9 @@ namespace dalroLor_DDA.Arquivo.Banco
                         classSegmentoN.Anexo16_18 = null;// Passar ANEXO (16,18) NULL para não conflitar no arquivo retorno.
 
                         classSegmentoN.Anexo17.mesAnoCompetencia = s.Substring(23, 6); // MM/AAAA da DataInicial do Anexo 17
-                        // The 12-character slice has the comma inserted at index 12, which is its
-                        // end. For example, "000000012345" becomes "000000012345,".
-                        classSegmentoN.Anexo17.valorPagamento = util.convertToDouble(s.Substring(85, 12).Insert(12, ",")); // Valor do Pagamento do Anexo 17
+                        // The 14-character slice has the comma inserted before its last two
+                        // digits. For example, "00000000012345" becomes "000000000123,45".
+                        classSegmentoN.Anexo17.valorPagamento = util.convertToDouble(s.Substring(85, 14).Insert(12, ",")); // Valor do Pagamento do Anexo 17
                         classSegmentoN.Anexo17.dataArrecadacao = util.convertToDate(s.Substring(99, 8), true).ToString(); // Data da Arrecada DDA DDMMAAAA do Anexo 17
                         classSegmentoN.Anexo17.nomeContribuinte = s.Substring(165, 30); // Nome do Contribuinte do Anexo 17
                         classSegmentoN.Anexo17.cnpjContribuinte = s.Substring(29, 14); // CNPJ do Contribuinte do Anexo 17
