@@ -96,7 +96,7 @@ namespace dalroLor_DDA.Arquivo.Banco
                         // NrTotalLotes and NrTotalRegistros are instance counters that are never
                         // reset. A second gerarRemessa on the same instance continues from the
                         // previous totals.
-                        NrTotalLotes += NrLote;
+                        NrTotalLotes++;
                     }
                     if (LoteJ.Transacoes.Count > 0)
                     {
@@ -104,7 +104,7 @@ namespace dalroLor_DDA.Arquivo.Banco
                         retorno += linhaLote(LoteJ.headerLote) + Environment.NewLine;
                         retorno += linhaDetalheSegmentoJ(LoteJ.Transacoes);
                         retorno += linhaTrailerLote(LoteJ.trailerLote) + Environment.NewLine;
-                        NrTotalLotes += NrLote;
+                        NrTotalLotes++;
                     }
 
                     // The file trailer is built from the counters accumulated by the batch writers
@@ -289,6 +289,7 @@ namespace dalroLor_DDA.Arquivo.Banco
             // The record sequence restarts at 1 for each batch, as the batch layout requires. The
             // per-batch count is then added to NrTotalRegistros at the end of the method.
             NrRegistro = 0;
+            VlTotalPagamentos = 0;
 
             try
             {
@@ -334,7 +335,6 @@ namespace dalroLor_DDA.Arquivo.Banco
                     linhaSegmento += util.Preencher(transacao.Transacao.ContaFavorecido.DVAgConta, 1, false, true);
                     linhaSegmento += util.Preencher(transacao.Transacao.Favorecido.Nome, 30, false, true);
                     linhaSegmento += util.Preencher(transacao.Transacao.Credito.SeuNumero, 20, false, true);
-                    linhaSegmento += util.Preencher(transacao.Transacao.Credito.CNAB, 4, false, true);
                     linhaSegmento += util.Preencher(transacao.Transacao.Credito.DataPagamento, 8, false, false);
                     linhaSegmento += util.Preencher(transacao.Transacao.Credito.TipoMoeda, 3, false, false);
                     linhaSegmento += util.Preencher(transacao.Transacao.Credito.CNAB, 17, false, true);
@@ -354,8 +354,8 @@ namespace dalroLor_DDA.Arquivo.Banco
                     linhaSegmento += util.Preencher(transacao.Transacao.Ocorrencia, 10, false, true);
                     #endregion
 
-                    // VlTotalPagamentos is never reset, so the trailer of a second batch carries
-                    // the sum of both batches' values.
+                    // VlTotalPagamentos is reset at the start of each batch, so the batch trailer
+                    // carries only this batch's values.
                     VlTotalPagamentos += transacao.Transacao.Credito.ValorPagamento;                     
                     retorno += linhaSegmento + Environment.NewLine;
 
@@ -372,9 +372,9 @@ namespace dalroLor_DDA.Arquivo.Banco
                         controleA.Lote = NrLote;
                         controleA.Registro = 3;
 
-                        // Segment B reuses the sequence number of its Segment A and does not
-                        // increment NrRegistro. The pair shares one number, and the B line is not
-                        // included in NrTotalRegistros.
+                        // Segment B takes the next sequence number after its Segment A, so the
+                        // B line is included in NrTotalRegistros.
+                        NrRegistro++;
                         servicoA.NrRegistro = NrRegistro;
                         servicoA.TipoMovimento = 0;
                         servicoA.CodigoMovimento = 0;
@@ -486,6 +486,7 @@ namespace dalroLor_DDA.Arquivo.Banco
             string linhaSegmento = "";
 
             NrRegistro = 0;
+            VlTotalPagamentos = 0;
 
             try
             {
@@ -622,8 +623,8 @@ namespace dalroLor_DDA.Arquivo.Banco
             // before the next batch increments it.
             trailer.Controle.Registro = 5;
             trailer.Controle.CNAB = "";
-            // Both totals are read from running instance counters, so they cover everything
-            // written since the instance was created.
+            // Both totals are read from instance counters: the record count covers everything
+            // written since the instance was created, the value only the current batch.
             trailer.TotalDoLote.QtdRegistros = NrTotalRegistros;
             trailer.TotalDoLote.ValorTotal = VlTotalPagamentos;
             return trailer;
@@ -640,7 +641,7 @@ namespace dalroLor_DDA.Arquivo.Banco
             controleTrailerLote.NrBanco = NrBanco;
             controleTrailerLote.Lote = NrLote;
             controleTrailerLote.Registro = 5;
-            totalLote.QtdRegistros = NrTotalRegistros;
+            totalLote.QtdRegistros = NrRegistro;
             totalLote.ValorTotal = VlTotalPagamentos;
 
             try
@@ -650,10 +651,9 @@ namespace dalroLor_DDA.Arquivo.Banco
                 retorno += util.Preencher(controleTrailerLote.Lote, 4, false, false);
                 retorno += util.Preencher(controleTrailerLote.Registro, 1, false, false);
                 retorno += util.Preencher("", 9, false, true);
-                // The record count includes only the lines counted in NrRegistro. Segment B and
-                // the second J line are left out.
+                // The record count includes only the lines counted in NrRegistro. The second J
+                // line is left out.
                 retorno += util.Preencher(totalLote.QtdRegistros, 6, false, false);
-                retorno += util.Preencher("", 3, false, true);
                 retorno += util.Preencher(totalLote.ValorTotal, 18, false, false);
                 retorno += util.Preencher("", 199, false, true);
 
@@ -691,10 +691,10 @@ namespace dalroLor_DDA.Arquivo.Banco
             totalArquivo.QtdRegistros = NrTotalRegistros;
             totalArquivo.QtdContasConciliacao = 0;
 
-            totalArquivo.QtdLotes = 1;                                                                   // Somatório de todos os lotes
+            totalArquivo.QtdLotes = NrTotalLotes;                                                        // Somatório de todos os lotes
 
             // GERAL = 1 é o registro de Header  + NrTotalLotes * 2 (Um registro Header + Um Trailer) + NrRegistros + 1 (Trailer geral do arquivo).
-            totalArquivo.QtdLotes = 1 + NrTotalLotes * 2 + NrTotalRegistros + 1;
+            totalArquivo.QtdRegistros = 1 + NrTotalLotes * 2 + NrTotalRegistros + 1;
 
             try
             {
@@ -807,9 +807,9 @@ namespace dalroLor_DDA.Arquivo.Banco
                     credito.SeuNumero = linha.Substring(73, 20).TrimStart().TrimEnd();
                     credito.DataPagamento = util.convertToDate(linha.Substring(93, 8), true);
                     credito.TipoMoeda = linha.Substring(101, 3);
-                    // The payment value is the 15 characters starting at column 121.
+                    // The payment value is the 15 characters starting at column 119.
                     // util.convertToDouble decides how the implied decimals are scaled.
-                    credito.ValorPagamento = util.convertToDouble(linha.Substring(121, 15));
+                    credito.ValorPagamento = util.convertToDouble(linha.Substring(119, 15));
                     segmento.Informacao = linha.Substring(177, 40).TrimEnd();
                     segmento.CodigoFinalidadeDOC = linha.Substring(217, 2);
                     segmento.CodigoFinalidadeTED = linha.Substring(219, 5);
