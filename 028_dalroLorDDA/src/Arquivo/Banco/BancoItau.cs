@@ -59,8 +59,8 @@ namespace dalroLor_DDA.Arquivo.Banco
 
         /// <summary>
         /// These counters live on the instance and are shared by every batch of one gerarRemessa
-        /// call. NrTotalRegistros and VlTotalPagamentos are never reset, so one instance
-        /// accumulates them across all batches and calls.
+        /// call. gerarRemessa resets NrLote and NrTotalRegistros at the start of each call, and
+        /// linhaLote resets VlTotalPagamentos at the start of each batch.
         /// </summary>
         protected int NrLote;
         protected int NrTotalLotes;
@@ -70,6 +70,7 @@ namespace dalroLor_DDA.Arquivo.Banco
         /// </summary>
         protected int NrRegistro;
         protected int NrTotalRegistros;
+        private int NrRegistrosInicioLote;
         /// <summary>
         /// Only the detail methods add to this total; the trailer lines read it. Segment A adds
         /// ValorPagamento, J adds ValorPagamento, O adds ValorTitulo, and N adds according to which
@@ -265,6 +266,7 @@ namespace dalroLor_DDA.Arquivo.Banco
                             log += util.Preencher(pagamento.Transacao.AnexoC35.dataPagamento, 8, false, false);
                             log += util.Preencher(pagamento.Transacao.AnexoC35.valorPagamento, 14, false, false);
                             log += util.Preencher(pagamento.Transacao.AnexoC35.complementoregistro, 30, true, true); //brancos
+                            this.VlTotalPagamentos += pagamento.Transacao.AnexoC35.valorPagamento;
                         }
                     }
                     else
@@ -335,6 +337,8 @@ namespace dalroLor_DDA.Arquivo.Banco
             clsTrailerDoArquivo trailerArquivo)
         {
             string strLinhaRemessa = "";
+            this.NrLote = 0;
+            this.NrTotalRegistros = 0;
 
             try
             {
@@ -345,8 +349,7 @@ namespace dalroLor_DDA.Arquivo.Banco
                 {
                     strLinhaRemessa = strLinhaRemessa + this.linhaHeaderArquivo(headerArquivo) + Environment.NewLine;
 
-                    // The A batch is written on its own check. J, O and N form an else-if chain,
-                    // so at most one of them goes into a file, in the priority J, then O, then N.
+                    // Each batch that has transactions is written in turn, in the order A, J, O, N.
                     if (LoteA.Transacoes.Count > 0)
                     {
                         this.NrLote += 1;
@@ -364,11 +367,11 @@ namespace dalroLor_DDA.Arquivo.Banco
                         this.NrTotalLotes += this.NrLote;
                         strLinhaRemessa = strLinhaRemessa + this.linhaTrailerLote(LoteJ.trailerLote) + Environment.NewLine;
                     }
-                    else if (loteO.Transacoes.Count > 0)
+                    if (loteO.Transacoes.Count > 0)
                     {
                         strLinhaRemessa = GetContentRemessa(loteO, strLinhaRemessa);
                     }
-                    else if (loteN.Transacoes.Count > 0)
+                    if (loteN.Transacoes.Count > 0)
                     {
                         strLinhaRemessa = GetContentRemessaLoteN(loteN, strLinhaRemessa);
                     }
@@ -516,6 +519,8 @@ namespace dalroLor_DDA.Arquivo.Banco
             this.dadosEmpresa = headerLote.Empresa;
             this.contaEmpresa = headerLote.Conta;
             this.enderecoEmpresa = headerLote.Endereco;
+            this.NrRegistrosInicioLote = this.NrTotalRegistros;
+            this.VlTotalPagamentos = 0;
 
             try
             {
@@ -1046,7 +1051,7 @@ namespace dalroLor_DDA.Arquivo.Banco
             controle.NrBanco = NrBanco;
             controle.Lote = this.NrLote;
             controle.Registro = 5;
-            totaLote.QtdRegistros = this.NrTotalRegistros;
+            totaLote.QtdRegistros = this.NrTotalRegistros - this.NrRegistrosInicioLote + 1;
             totaLote.ValorTotal = this.VlTotalPagamentos;
 
             try
@@ -1082,9 +1087,8 @@ namespace dalroLor_DDA.Arquivo.Banco
             controle.NrBanco = NrBanco;
             controle.Lote = this.NrLote;
             controle.Registro = 5;
-            // The quantity written is the running file-wide record count, not a count for this
-            // batch alone.
-            totaLote.QtdRegistros = this.NrTotalRegistros;
+            // The quantity written counts this batch's header, details and trailer.
+            totaLote.QtdRegistros = this.NrTotalRegistros - this.NrRegistrosInicioLote + 1;
             totaLote.ValorTotal = this.VlTotalPagamentos;
 
             try
@@ -1137,10 +1141,9 @@ namespace dalroLor_DDA.Arquivo.Banco
             // type 0.
             controle.Lote = 9999;
             controle.Registro = 9;
-            totalArquivo.QtdLotes = 1;
+            totalArquivo.QtdLotes = this.NrLote;
             // The file trailer does not increment NrTotalRegistros itself, so it adds 1 to count
-            // its own line. The lot count is always written as 1, whatever number of batches the
-            // file contains.
+            // its own line. The lot count is the number of batches written in the file.
             totalArquivo.QtdRegistros = this.NrTotalRegistros + 1;
             totalArquivo.QtdContasConciliacao = 0;
             // The passed trailer object is overwritten with the values actually written, so the
@@ -1460,9 +1463,8 @@ namespace dalroLor_DDA.Arquivo.Banco
                     {
                         retornoSeg.Anexo16_18 = null;
                         retornoSeg.Anexo17.mesAnoCompetencia = linha.Substring(23, 6);
-                        // The 12-character slice gets its comma at index 12, which is after the
-                        // last digit.
-                        retornoSeg.Anexo17.valorPagamento = util.convertToDouble(linha.Substring(85, 12).Insert(12, ","));
+                        // The 14-character slice gets its comma at index 12, leaving two decimals.
+                        retornoSeg.Anexo17.valorPagamento = util.convertToDouble(linha.Substring(85, 14).Insert(12, ","));
                         retornoSeg.Anexo17.dataArrecadacao = util.convertToDate(linha.Substring(99, 8), true).ToString();
                         retornoSeg.Anexo17.nomeContribuinte = linha.Substring(165, 30);
                         retornoSeg.Anexo17.cnpjContribuinte = linha.Substring(29, 14);
