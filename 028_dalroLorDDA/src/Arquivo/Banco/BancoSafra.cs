@@ -95,6 +95,9 @@ namespace dalroLor_DDA.Arquivo.Banco {
                     data.DataAtual = DateTime.Now.Date.ToString("ddMMyyyy");
                     data.NumeroArquivo = linha.Substring(388, 6);
                     data.NumeroSequencial = linha.Substring(394, 6);
+                    if (HeaderArquivoRetorno == null)
+                        HeaderArquivoRetorno = new List<RetornoSafraHeader>();
+                    HeaderArquivoRetorno.Add(data);
                 }
             }
             catch (Exception erro){
