@@ -211,18 +211,20 @@ namespace dalroLor_DDA.Arquivo
                 objSegmentoA.Controle.Lote = registroSegmentoA.LoteServico;
                 objSegmentoA.Controle.Registro = registroSegmentoA.TipoRegistro;
                 objSegmentoA.Controle.NrBanco = registroSegmentoA.NumeroBanco;
-                // Dates must be exactly ddMMyyyy. ToString then formats with the current culture,
-                // so the stored text changes with the machine's locale.
+                // Dates must be exactly ddMMyyyy; an all-zero effective date is not assigned.
+                // ToString then formats with the current culture, so the stored text changes
+                // with the machine's locale.
                 objSegmentoA.Credito.Data = DateTime.ParseExact(registroSegmentoA.DataCredito, "ddMMyyyy", System.Globalization.CultureInfo.InvariantCulture).ToString();
-                objSegmentoA.Credito.DataRealPagamento = DateTime.ParseExact(registroSegmentoA.DataEfetivacaoCredito, "ddMMyyyy", System.Globalization.CultureInfo.InvariantCulture).ToString();
+                if (registroSegmentoA.DataEfetivacaoCredito.Trim('0') != "")
+                    objSegmentoA.Credito.DataRealPagamento = DateTime.ParseExact(registroSegmentoA.DataEfetivacaoCredito, "ddMMyyyy", System.Globalization.CultureInfo.InvariantCulture).ToString();
                 objSegmentoA.Credito.NossoNumero = registroSegmentoA.NossoNumero;
                 objSegmentoA.Credito.SeuNumero = registroSegmentoA.SeuNumero.ToString();
                 objSegmentoA.Credito.TipoMoeda = registroSegmentoA.TipoMoeda;
                 // Amounts carry two implied decimals, e.g. "000000012345" becomes 123.45. An
-                // all-zero field trims to "", and Convert.ToDecimal throws on that. Parsing the
+                // all-zero field trims to "" and is padded back to "0". Parsing the
                 // "{0:#.00}" text back depends on the current culture's decimal separator.
-                objSegmentoA.Credito.ValorPagamento = double.Parse(string.Format("{0:#.00}", Convert.ToDecimal(registroSegmentoA.ValorACreditar.TrimStart('0')) / 100));
-                objSegmentoA.Credito.ValorRealPagamento = double.Parse(string.Format("{0:#.00}", Convert.ToDecimal(registroSegmentoA.ValorCreditoEfetuado.TrimStart('0')) / 100));
+                objSegmentoA.Credito.ValorPagamento = double.Parse(string.Format("{0:#.00}", Convert.ToDecimal(registroSegmentoA.ValorACreditar.TrimStart('0').PadLeft(1, '0')) / 100));
+                objSegmentoA.Credito.ValorRealPagamento = double.Parse(string.Format("{0:#.00}", Convert.ToDecimal(registroSegmentoA.ValorCreditoEfetuado.TrimStart('0').PadLeft(1, '0')) / 100));
                 objSegmentoA.Favorecido.Nome = registroSegmentoA.NomeFornecedor;
                 objSegmentoA.Favorecido.NrCpfCnpjEntidadeEmpresa = registroSegmentoA.NumeroCpfCnpjFornecedor;
                 // TipoInscricao is filled from TipoMovimento, the same value as
