@@ -156,7 +156,7 @@ namespace dalroLor_DDA.ContaBancaria
         /// Assignment order matters. Nr_Agencia and Nr_Conta derive their split fields first, and
         /// then the explicit nrAgencia, dvAgencia, nrConta and dvConta arguments overwrite them.
         /// With the defaults, NrAgencia becomes "0" and NrConta 0 whatever the raw text held.
-        /// TipoDeConta is never assigned from its argument.
+        /// TipoDeConta is assigned from its argument.
         /// </summary>
         public clsConta(string nrBanco = "", string nomeBanco = "", string codigoISPB = "", string tipoDeConta = "1",
                         string nr_Agencia = "", string nrAgencia = "0", string dvAgencia = "", string nr_Conta = "",
@@ -166,6 +166,7 @@ namespace dalroLor_DDA.ContaBancaria
             this.NrBanco = nrBanco;
             this.NomeBanco = nomeBanco;
             this.CodigoISPB = codigoISPB;
+            this.TipoDeConta = tipoDeConta;
             this.Nr_Agencia = nr_Agencia;
             this.NrAgencia = nrAgencia;
             this.DVAgencia = dvAgencia;
@@ -191,6 +192,7 @@ namespace dalroLor_DDA.ContaBancaria
             this.NrBanco = conta.NrBanco;
             this.NomeBanco = conta.NomeBanco;
             this.CodigoISPB = conta.CodigoISPB;
+            this.TipoDeConta = conta.TipoDeConta;
             this.Nr_Agencia = conta.Nr_Agencia;
             this.NrAgencia = conta.NrAgencia;
             this.DVAgencia = conta.DVAgencia;
