@@ -80,12 +80,7 @@ namespace dalroLor_DDA.DDA.ServicosBancarios.Segmento_O
         {
             get
             {
-                // Reparses only when the text is empty, so DateTime.Parse throws on that path.
-                if (String.IsNullOrEmpty(DataDeVencimento))
-                {
-                    _DataVencimento = _util.extrairData(DateTime.Parse(DataDeVencimento));
-                }
-
+                // No reparse: the field already holds the extracted or assigned text.
                 return _DataVencimento;
             }
             set { _DataVencimento = value; }
@@ -109,11 +104,6 @@ namespace dalroLor_DDA.DDA.ServicosBancarios.Segmento_O
         {
             get
             {
-                if (String.IsNullOrEmpty(DatadePagamento))
-                {
-                    _DataPagamento = _util.extrairData(DateTime.Parse(DatadePagamento));
-                }
-
                 return _DataPagamento;
             }
             set { _DataPagamento = value; }
