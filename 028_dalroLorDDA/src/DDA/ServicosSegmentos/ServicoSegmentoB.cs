@@ -36,7 +36,7 @@ namespace dalroLor_DDA.DDA.ServicosSegmentos
         }
 
         /// <summary>
-        /// NumeroEndereco.Value throws when the entity has no address number. The city is looked up
+        /// A missing address number gives the default value of NumeroEndereco. The city is looked up
         /// twice, once for the name and once for the UF.
         /// </summary>
         public Entidade.clsEndereco PopulaDadosEnderecoFavorecido(int entidade)
@@ -51,7 +51,7 @@ namespace dalroLor_DDA.DDA.ServicosSegmentos
                 Complemento = retorno.DescricaoComplemento,
                 Email = retorno.Email,
                 Logradouro = VerificaStringNulaOuVazia(retorno.Endereco),
-                Numero = retorno.NumeroEndereco.Value,
+                Numero = retorno.NumeroEndereco.GetValueOrDefault(),
                 UF = _buscaEntidadeServico.BuscarCidadeEntidade(retorno.CodigoCidade).Uf
             };
             
