@@ -64,6 +64,7 @@ namespace dalroLor_DDA.ServicosBancarios.Segmento_A
             DataPagamento = credito.DataPagamento;
             QtdMoeda = credito.QtdMoeda;
             ValorPagamento = credito.ValorPagamento;
+            NossoNumero = credito.NossoNumero;
             DataRealPagamento = credito.DataRealPagamento;
             ValorRealPagamento = credito.ValorRealPagamento;
             CNAB = credito.CNAB;
