@@ -54,6 +54,7 @@ namespace dalroLor_DDA.ServicosBancarios.Segmento_B
             Servico = servico;
             DadosFavorecido = dadosfavorecido;
             EnderecoFavorecido = enderecofavorecido;
+            Pagamento = pagamento;
             CodigoDocumentoFavorecido = codigodocumentofavorecido;
             Aviso = aviso;
             // ISPB and SIAPE codes are held as Int32, so any leading zeros in the source text are
@@ -111,6 +112,9 @@ namespace dalroLor_DDA.ServicosBancarios.Segmento_B
             Ocorrencia = segmento.Ocorrencia;
             CodigoUGCentralizadoraSIAPE = segmento.CodigoUGCentralizadoraSIAPE;
             CNAB = segmento.CNAB;
+            Pagamento = segmento.Pagamento;
+            TipoChavePix = segmento.TipoChavePix;
+            ChavePix = segmento.ChavePix;
         }//FIM - Método construtor
 
         #endregion
