@@ -219,6 +219,15 @@ namespace dalroLor_DDA.ServicosBancarios.Segmento_J
             CodigoDeBarras = boleto.CodigoDeBarras;
             if (!string.IsNullOrEmpty(boleto.LinhaDigitavel))
                 LinhaDigitavel = boleto.LinhaDigitavel;
+            SeuNumero = boleto.SeuNumero;
+            DataPagamento = boleto.DataPagamento;
+            Desconto = boleto.Desconto;
+            Acrescimo = boleto.Acrescimo;
+            DataVencimento = boleto.DataVencimento;
+            ValorTitulo = boleto.ValorTitulo;
+            ValorDoTitulo = boleto.ValorDoTitulo;
+            QtdMoeda = boleto.QtdMoeda;
+            Moeda = boleto.Moeda;
         }
 
         protected void setBoleto(string codigoBarra)
