@@ -224,7 +224,8 @@ namespace dalroLor_DDA.ServicosBancarios.Segmento_J
                 _DataDeVencimento = value;
                 // The text is parsed with DateTime.Parse under the current culture, and the
                 // helper's formatted result is stored in DataVencimento.
-                DataVencimento = util.extrairData(DateTime.Parse(DataDeVencimento));
+                if (!String.IsNullOrEmpty(value))
+                    DataVencimento = util.extrairData(DateTime.Parse(DataDeVencimento));
             }
             get { return _DataDeVencimento; }
         }
@@ -238,7 +239,7 @@ namespace dalroLor_DDA.ServicosBancarios.Segmento_J
             set { _DataVencimento = value; }
             get
             {
-                if (String.IsNullOrEmpty(DataDeVencimento))
+                if (!String.IsNullOrEmpty(DataDeVencimento))
                     _DataVencimento = util.extrairData(DateTime.Parse(DataDeVencimento));
 
                 return _DataVencimento;
@@ -303,7 +304,8 @@ namespace dalroLor_DDA.ServicosBancarios.Segmento_J
             set
             {
                 _DataPagamento = value;
-                DataPagamento = util.extrairData(DateTime.Parse(DatadePagamento));
+                if (!String.IsNullOrEmpty(value))
+                    DataPagamento = util.extrairData(DateTime.Parse(DatadePagamento));
             }
             get { return _DataPagamento; }
         }
@@ -316,9 +318,6 @@ namespace dalroLor_DDA.ServicosBancarios.Segmento_J
             set { _DataPagamento = value; }
             get
             {
-                if (String.IsNullOrEmpty(DatadePagamento))
-                    _DataPagamento = util.extrairData(DateTime.Parse(DatadePagamento));
-
                 return _DataPagamento;
             }
         }
