@@ -207,8 +207,8 @@ namespace dalroLor_DDA.Utilidades
         // Converte letras do CNPJ para valores numéricos
         private int GetValor(char c)
         {
-            // Digits count as their value; letters count as 10 for A, 11 for B, up to 35 for Z.
-            return char.IsDigit(c) ? c - '0' : (c - 'A' + 10);
+            // Each character counts as its character code minus 48: digits keep their value, letters count as 17 for A up to 42 for Z.
+            return c - '0';
         }
 
         #region Formatações
