@@ -173,10 +173,9 @@ namespace Mivorio.Empresarial.IntegracaoNfse.Entidades.Emissao
         public decimal ValorReducaoSubContratado { get; set; }
 
         /// <summary>
-        /// The wire name is used as written. The receiving side must match this exact string,
-        /// spaces included.
+        /// The wire name is used as written. The receiving side must match this exact string.
         /// </summary>
-        [JsonProperty("ValorReducaoAssistenciah pdaMedica")]
+        [JsonProperty("ValorReducaoAssistenciaMedica")]
         public decimal ValorReducaoAssistenciaMedica { get; set; }
 
         [JsonProperty("ValorReducaoMateriais")]
