@@ -27,6 +27,7 @@ public partial class BuscaPessoasServico
     /// </summary>
     private Pessoa Criar(Entidade entidade, Cidade cidade, AtividadeFederal atividadeFederal)
     {
+        var cepNumeros = entidade.CEP == null ? "" : FiltrarApenasNumeros(entidade.CEP);
         var entidadeRetorno = new Pessoa
         {
             NomePessoa = entidade.Nome,
@@ -38,7 +39,7 @@ public partial class BuscaPessoasServico
             AliquotaSimplesNacional = 0.00m,
             InscricaoProdutor = entidade?.NumeroInscricaoProdutor,
             ProdutorRural = entidade.ProdutorRural,
-            Cep = FiltrarApenasNumeros(entidade.CEP).Substring(0, 2) + "." + FiltrarApenasNumeros(entidade.CEP).Substring(2, 3) + "-" + FiltrarApenasNumeros(entidade.CEP).Substring(5, 3),
+            Cep = cepNumeros.Length < 8 ? cepNumeros : cepNumeros.Substring(0, 2) + "." + cepNumeros.Substring(2, 3) + "-" + cepNumeros.Substring(5, 3),
             Bairro = entidade.Bairro,
             Telefone = (string.IsNullOrEmpty(entidade.Telefone)) ? 0 : int.Parse(FiltrarApenasNumeros(entidade.Telefone).Length > 8 ? FiltrarApenasNumeros(entidade.Telefone).Substring(0, 8) : FiltrarApenasNumeros(entidade.Telefone)),
             Ddd = int.Parse(string.IsNullOrEmpty(entidade.NumeroDdd) ? "0" : entidade.NumeroDdd),
