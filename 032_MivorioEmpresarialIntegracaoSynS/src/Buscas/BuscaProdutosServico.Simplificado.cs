@@ -61,13 +61,13 @@ public partial class BuscaProdutosServico
     {
         if (codigoNcm == null) return "9999.99.99";
 
-        // Padding happens before the non-digits are stripped. A formatted input such as "8471.30"
-        // can end up shorter than 8 digits, and then Substring throws.
-        return FiltrarApenasNumeros(codigoNcm.PadRight(8, '0')).Substring(0, 4) 
+        // Non-digits are stripped before padding, so a formatted input such as "8471.30"
+        // still yields at least 8 digits.
+        return FiltrarApenasNumeros(codigoNcm).PadRight(8, '0').Substring(0, 4) 
                 + "." 
-                + FiltrarApenasNumeros(codigoNcm.PadRight(8, '0')).Substring(4, 2) 
+                + FiltrarApenasNumeros(codigoNcm).PadRight(8, '0').Substring(4, 2) 
                 + "." 
-                + FiltrarApenasNumeros(codigoNcm.PadRight(8, '0')).Substring(6, 2);
+                + FiltrarApenasNumeros(codigoNcm).PadRight(8, '0').Substring(6, 2);
     }
 
     /// <summary>
