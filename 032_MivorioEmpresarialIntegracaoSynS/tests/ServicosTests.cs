@@ -206,7 +206,7 @@ namespace MivorioEmpresarialIntegracaoSynS.Tests
                 var linhas = Linhas();
                 Assert.Equal(new[] { "A", "B", "C", "D", "E", "F", "G", "H" }, linhas.Select(x => x.Split(';')[0]).ToArray());
                 Assert.StartsWith("A;Destinatário;2;98.765.432/0001-10;", linhas[0]);
-                Assert.StartsWith("C;12345678000190;98.765.432/0001-10;321;321;CTE;8;;05/03/2024;05/03/2024;300,00;", linhas[2]);
+                Assert.StartsWith("C;12345678000190;98765432000110;321;321;CTE;8;;05/03/2024;05/03/2024;300,00;", linhas[2]);
                 Assert.EndsWith(";1;P;1;1;15;;0;;4314902;;4205407;0", linhas[2]);
                 Assert.Equal("D;5353;1;300;300;12;36;0,00;0,00", linhas[3]);
                 Assert.Equal("G;00;321", linhas[6]);

@@ -31,7 +31,7 @@ public class BuscarCteServico
         return new DocumentoFiscal
         {
             CodigoEstabelecimento = filial.NumeroCPFCNPJSemFormatacao,
-            CodigoFornecedor = ((entidadeDocumento.NumeroCPFCNPJ.Replace(".", "").Replace("-", "").Replace("/", "") != null) ? entidadeDocumento.NumeroCPFCNPJ : ""),
+            CodigoFornecedor = ((entidadeDocumento.NumeroCPFCNPJ.Replace(".", "").Replace("-", "").Replace("/", "") != null) ? entidadeDocumento.NumeroCPFCNPJ.Replace(".", "").Replace("-", "").Replace("/", "") : ""),
             NumeroDocumento = int.Parse(cteLancamento.NumeroDocumento != null ? cteLancamento.NumeroDocumento : "0"),
             NumeroFinal = int.Parse(cteLancamento.NumeroDocumento != null ? cteLancamento.NumeroDocumento : "0"),
             Especie = serie.Especie,
