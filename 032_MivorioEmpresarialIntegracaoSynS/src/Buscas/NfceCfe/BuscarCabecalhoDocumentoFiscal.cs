@@ -25,7 +25,7 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.NfceCfe
 
         /// <summary>
         /// impressora, formaPagamento, entidadeCabecalho and entidadeFilial are dereferenced
-        /// without checks and must be non-null; serie is read for Especie before its null checks.
+        /// without checks and must be non-null; serie may be null.
         /// </summary>
         private CabecalhoDocumentoFiscal PopularCabecalho(LancamentoPdv lancamentoPdv, SerieNota serie,
             ImpressoraFiscalPdv impressora, EntidadeClassificacao entidadeClassificacao, Entidade entidadeCabecalho,
@@ -39,7 +39,7 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.NfceCfe
                 CodigoPessoa = entidadeCabecalho.NumeroCPFCNPJ,
                 NumeroNf = lancamentoPdv.NumeroCupomFiscal,
                 NumeroNfFinal = lancamentoPdv.NumeroCupomFiscal,
-                EspecieNf = serie.Especie,
+                EspecieNf = serie == null ? null : serie.Especie,
                 SerieNf = serie == null ? null : serie.NumeroSerie.Length > 3 ? serie.NumeroSerie.Substring(1, 3) : serie.NumeroSerie,
                 SubSerieNf = null,
                 DataLancamentoFiscal = lancamentoPdv.DataCupomFiscal,
