@@ -224,7 +224,7 @@ namespace MivorioEmpresarialIntegracaoSynS.Tests
             contexto.Inserir(new SerieNota { Codigo = 8, Especie = "NFCE", CodigoSintegra = 65, NumeroSerie = "1" });
             contexto.Inserir(new SerieNota { Codigo = 9, Especie = "CFE", CodigoSintegra = 59, NumeroSerie = "1" });
             contexto.Inserir(new Mivorio.Empresarial.BD.Tabelas.Pdv.ImpressoraFiscalPdv { Codigo = 2, Descricao = "Caixa 1", Nfce = nfce, SatCfe = satCfe, CodigoSerieNfce = 8, CodigoSerieSatCfe = 9, NumeroSerie = "900012345", NumeroCaixa = 1, Tipo = "SAT" });
-            contexto.Inserir(new NaturezaMaterial { Codigo = 6, CodigoSituacaoTributariaPisSaida = "01", CodigoTabelaSpedTipoCreditoPisCofins = "01" });
+            contexto.Inserir(new NaturezaMaterial { Codigo = 6, CodigoSituacaoTributariaPisSaida = "01", CodigoSituacaoTributariaCofinsSaida = 6, CodigoTabelaSpedTipoCreditoPisCofins = "01" });
             contexto.Inserir(new MaterialUnidade { Codigo = 1, Abreviatura = "UN" });
             contexto.Inserir(new Grupo { Codigo = 1, CodigoGrupoMivorioTributario = 7 });
             contexto.Inserir(new Material { Codigo = 100, Descricao = "Parafuso", CodigoNcm = "73181500", CodigoUnidade = 1, CodigoGrupo = 1, CodigoTipoItem = "00" });
@@ -262,7 +262,7 @@ namespace MivorioEmpresarialIntegracaoSynS.Tests
                 Assert.StartsWith("C;12.345.678/0001-90;123.456.789-09;55;55;NFCE;1;;08/03/2024;08/03/2024;20;0,00;0,00;0,00;0,00;65;", linhas[2]);
                 Assert.EndsWith(";15;0;0;;;;;0", linhas[2]); // regular, not cancelled (a cancelled sale has CD_STATUS 4)
                 Assert.Equal("D;5102;1;20;20;17;3,4;0,00;0,00", linhas[3]);
-                Assert.Equal("F;1;100;5102;20;20;2,000000;1;1,65;0,33000;01;1;0;0,00000;01", linhas[5]);
+                Assert.Equal("F;1;100;5102;20;20;2,000000;1;1,65;0,33000;01;6;0;0,00000;01", linhas[5]);
                 Assert.Equal("H;00;55;001;08/04/2024;10", linhas[7]);
                 Assert.Equal(15L, contexto.LogsIntegracoesSyn.Single().CodigoLancamento);
             }

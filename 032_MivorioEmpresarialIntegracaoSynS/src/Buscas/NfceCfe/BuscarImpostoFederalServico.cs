@@ -41,7 +41,7 @@ public class BuscarImpostoFederalServico
             ValorPis = lancamento.ValorPis,
             Quantidade = lancamento.NumeroQuantidade,
             TipoCreditoPis = material.CodigoTabelaSpedtipoCreditoPisCofins == null ? cme.CodigoTabelaSpedTipoCreditoPisCofins : material.CodigoTabelaSpedtipoCreditoPisCofins,
-            CodigoSituacaoTributariaCofins = int.Parse(new Regex("[^0-9]").Replace(cme.CodigoTabelaSpedTipoCreditoPisCofins, "")),
+            CodigoSituacaoTributariaCofins = cme.CodigoSituacaoTributariaCofinsSaida,
             AliquotaCofins = lancamento.AliquotaCofins,
             ValorCofins = lancamento.ValorCofins,
             TipoCreditoCofins = material.CodigoTabelaSpedtipoCreditoPisCofins == null ? cme.CodigoTabelaSpedTipoCreditoPisCofins : material.CodigoTabelaSpedtipoCreditoPisCofins
