@@ -63,7 +63,7 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.NotaEntrada
                 ValorBaseCalculoIpi = itens.ValorBaseIpi,
                 AliquotaIpi = itens.AliquotaIpi,
                 ValorIpi = itens.ValorIpi,
-                CstIss = nota.Especie.ToUpper() == "NFS" || nota.Especie.ToUpper() == "NFSE" ? int.Parse(itens.CodigoSituacaoTributaria) : 0,
+                CstIss = nota.Especie.ToUpper() == "NFS" || nota.Especie.ToUpper() == "NFSE" ? int.Parse(new Regex("[^0-9]").Replace(itens.CodigoSituacaoTributaria ?? "000", string.Empty)) : 0,
                 ValorBaseCalculoIss = nota.Especie.ToUpper() == "NFS" || nota.Especie.ToUpper() == "NFSE" ? retido?.ValorBaseCalculoIssQn : 0.0m,
                 AliquotaIss = nota.Especie.ToUpper() == "NFS" || nota.Especie.ToUpper() == "NFSE" ? retido?.AliquotaIssQn : 0.0m,
                 ValorIss = nota.Especie.ToUpper() == "NFS" || nota.Especie.ToUpper() == "NFSE" ? retido?.ValorIssQn : 0.0m,
