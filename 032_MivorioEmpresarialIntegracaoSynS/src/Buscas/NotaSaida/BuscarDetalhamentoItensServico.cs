@@ -41,7 +41,7 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.NotaSaida
                 CodigoUnidadeMedida = itens.Unidade,
                 CstIcmsSt = int.Parse(natureza.SituacaoTributaria),
                 CstIpi = natureza.CodigoSituacaoTributariaIpiSaida ?? 0,
-                CstIss = int.Parse(itens.CodigoSituacaoTributaria),
+                CstIss = int.Parse(new Regex("[^0-9]").Replace(itens.CodigoSituacaoTributaria, "")),
                 IndicadorNaturezaFrete = (IndicadorNaturezaFrete)nota.CodigoFrete,
                 Quantidade = itens.Quantidade,
                 ReferenciaProduto = itens.CodigoMaterial.ToString(),
