@@ -51,7 +51,7 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.NotaSaida
             // int.Parse.
             documentoFiscal.NumeroDocumento = int.Parse(nota.NumeroDocumento == null ? "0": nota.NumeroDocumento);
             documentoFiscal.NumeroFinal = int.Parse(nota.NumeroDocumento == null ? "0": nota.NumeroDocumento);
-            documentoFiscal.Especie = serie.Especie;
+            if (serie != null) documentoFiscal.Especie = serie.Especie;
             documentoFiscal.Serie = serie?.DescricaoSped ?? nota.CodigoSerie.ToString();
             documentoFiscal.DataEscrituracao = nota.DataCadastro; 
             // A note without an emission date cannot be exported and stops the conversion with an
@@ -65,7 +65,7 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.NotaSaida
             documentoFiscal.ValorAbatimentoNaoTributado = (decimal)0.00;
             documentoFiscal.ValorPedagio = (decimal)0.00;
             documentoFiscal.AcrescimoFinanceiro = (decimal)0.00;
-            documentoFiscal.CodigoModeloDocumentoFiscal = serie.CodigoSintegra;
+            if (serie != null) documentoFiscal.CodigoModeloDocumentoFiscal = serie.CodigoSintegra;
             // An empty access key is sent as "0"; a null key passes through unchanged.
             documentoFiscal.ChaveEletronica = nota.ChaveEletronica != "" ? nota.ChaveEletronica : "0";
             documentoFiscal.Complemento = LimitarTamanhoString(nota.Observacao, 100);
