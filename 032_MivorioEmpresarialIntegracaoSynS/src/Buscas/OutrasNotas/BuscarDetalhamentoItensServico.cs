@@ -54,7 +54,7 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.OutrasNotas
                 AliquotaIpi = itens.AliquotaIpi,
                 ValorIpi = itens.ValorIpi,
                 CstIss = nota.Especie.ToUpper() == "NFS" || nota.Especie.ToUpper() == "NFSE"
-                    ? int.Parse(itens.CodigoSituacaoTributaria)
+                    ? int.Parse(new Regex(@"[^0-9]").Replace(itens.CodigoSituacaoTributaria, ""))
                     : 0,
                 ValorBaseCalculoIss = nota.Especie.ToUpper() == "NFS" || nota.Especie.ToUpper() == "NFSE"
                     ? retido.ValorBaseCalculoIss
