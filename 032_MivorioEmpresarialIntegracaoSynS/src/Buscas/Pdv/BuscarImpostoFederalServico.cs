@@ -43,7 +43,7 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos.Buscas.Pdv
                 AliquotaPis = lancamento.AliquotaPis,
                 ValorPis = lancamento.ValorPis,
                 TipoCreditoPis = material.CodigoTabelaSpedtipoCreditoPisCofins ?? cme.CodigoTabelaSpedTipoCreditoPisCofins,
-                CodigoSituacaoTributariaCofins = int.Parse(new Regex("[^0-9]").Replace(cme.CodigoTabelaSpedTipoCreditoPisCofins, "")),
+                CodigoSituacaoTributariaCofins = cme.CodigoSituacaoTributariaCofinsSaida,
                 AliquotaCofins = lancamento.AliquotaCofins,
                 ValorCofins = lancamento.ValorCofins,
                 TipoCreditoCofins = material.CodigoTabelaSpedtipoCreditoPisCofins ?? cme.CodigoTabelaSpedTipoCreditoPisCofins
