@@ -28,8 +28,7 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos
         }
 
         /// <summary>
-        /// Returns each PDV sale at most once per log row: a sale with several TBL_PDV log rows
-        /// appears once per row, so duplicates are possible when logs repeat.
+        /// Returns each PDV sale at most once, even when it has several TBL_PDV log rows.
         /// </summary>
         private System.Collections.Generic.List<LancamentoPdv> BuscarLancamento(FiltrosIntegracao filtros)
         {
@@ -44,6 +43,9 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos
                 .Where(x => filtros.ReintegrarLancamentos || x.synLog == null || !x.synLog.IdIntegracaoSyn.HasValue)
                 .Where(x => x.x.x.impressoraFiscal.SatCfe && (x.x.x.pdv.CodigoStatus == 2 || x.x.x.pdv.CodigoStatus == 4))
                 .Select(x => x.x.x.pdv)
+                .ToList()
+                .GroupBy(pdv => pdv.CodigoPdv)
+                .Select(grupo => grupo.First())
                 .ToList();
         }
 
