@@ -81,14 +81,19 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos
         }
 
         /// <summary>
-        /// Returns null when no document qualifies; otherwise one batch with one segment per
-        /// document, in the order the query returned them.
+        /// Returns null when no document qualifies or the branch has no service item configured;
+        /// otherwise one batch with one segment per document, in the order the query returned them.
         /// </summary>
         protected override Lancamento BuscarDados(FiltrosIntegracao filtros)
         {
             var cTETransportesConhecimentoFrete = BuscarLancamentos(filtros);
 
             if (!cTETransportesConhecimentoFrete.Any())
+            {
+                return null;
+            }
+
+            if (BuscarServico() == null)
             {
                 return null;
             }
