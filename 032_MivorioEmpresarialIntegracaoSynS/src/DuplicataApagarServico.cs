@@ -63,12 +63,12 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos
                 // NumeroDocumento is parsed as an integer inside the query expression, so the
                 // bound only works where the provider can translate int.Parse and every number in
                 // scope is numeric.
-                predicate.And(x => int.Parse(x.NumeroDocumento) >= filtros.NumeroDocumentoInicial);
+                predicate = predicate.And(x => int.Parse(x.NumeroDocumento) >= filtros.NumeroDocumentoInicial);
             }
 
             if (filtros.NumeroDocumentoFinal.HasValue)
             {
-                predicate.And(x => int.Parse(x.NumeroDocumento) <= filtros.NumeroDocumentoFinal);
+                predicate = predicate.And(x => int.Parse(x.NumeroDocumento) <= filtros.NumeroDocumentoFinal);
             }
 
             return predicate;
