@@ -56,7 +56,8 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos
                 && (x.x.pdv.CodigoStatus == (sbyte)StatusVenda.Finalizada 
                 || x.x.pdv.CodigoStatus == (sbyte)StatusVenda.Cancelada)
             )
-            .Select(x => x.x.pdv).ToList();
+            .Select(x => x.x.pdv).ToList()
+            .GroupBy(pdv => pdv.CodigoPdv).Select(g => g.First()).ToList();
             return resultado;
         }
 

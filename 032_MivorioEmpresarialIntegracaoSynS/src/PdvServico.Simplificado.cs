@@ -46,7 +46,8 @@ public partial class PdvServico : ServicoBase<LancamentoFiscalIntegracao, Lancam
                             !x.x.x.impressoraFiscal.SatCfe &&
                             (x.x.x.pdv.CodigoStatus == 2 ||
                              x.x.x.pdv.CodigoStatus == 4))
-                .Select(x => x.x.x.pdv).ToList();
+                .Select(x => x.x.x.pdv).ToList()
+                .GroupBy(pdv => pdv.CodigoPdv).Select(g => g.First()).ToList();
     }
 
     /// <summary>
@@ -54,8 +55,7 @@ public partial class PdvServico : ServicoBase<LancamentoFiscalIntegracao, Lancam
     /// </summary>
     protected override Lancamento BuscarDados(FiltrosIntegracao filtros)
     {
-        // The count of integrated receipts is the raw list size, including any duplicates from the
-        // log join.
+        // The count of integrated receipts is the list size.
         var lancamentos = BuscarLancamento(filtros);
 
         if (!lancamentos.Any()) return null;
