@@ -36,7 +36,7 @@ namespace Mivorio.Empresarial.IntegracaoSyn.Servicos
                 from outrasNotas in _contexto.OutrasNotas.Where(GeradorFiltros(filtros))
                 join tipoDocumento in _contexto.TiposDocumento on outrasNotas.CodigoTipoDocumento equals tipoDocumento.Codigo
                 join synLog in _contexto.LogsIntegracoesSyn.Where(log => log.DescricaoOrigemTabela == "TBL_NOTAS_EMITIDAS")
-                    on outrasNotas.Codigo equals synLog.CodigoLancamento into lj
+                    on (long?)outrasNotas.Codigo equals synLog.CodigoLancamento into lj
                 from synLogIntegracaoLeft in lj.DefaultIfEmpty()
                 where filtros.ReintegrarLancamentos ||
                       synLogIntegracaoLeft == null ||
