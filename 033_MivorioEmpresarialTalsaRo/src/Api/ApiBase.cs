@@ -73,6 +73,8 @@ namespace Mivorio.Empresarial.TalsaRo.Api
 
             _api.ExecuteAsync<T>(request, (response, asyncHandle) =>
             {
+                try
+                {
                 if (response.ErrorException != null || response.StatusCode == 0)
                 {
                     taskCompletionSource.SetException(new ApiIndisponivelExcecao($"Não foi possível realizar a conexão com a API. Causa: {response.ErrorMessage}. "));
@@ -116,6 +118,11 @@ namespace Mivorio.Empresarial.TalsaRo.Api
                     return;
                 }
                 taskCompletionSource.SetResult(retornoRequisicao.Dados);
+                }
+                catch (Exception)
+                {
+                    taskCompletionSource.TrySetException(new ApiTalsaRoExcecao("Erro ao converter os dados do retorno!"));
+                }
 
             });
             return await taskCompletionSource.Task;
@@ -134,6 +141,8 @@ namespace Mivorio.Empresarial.TalsaRo.Api
 
             _api.ExecuteAsync<List<T>>(request, (response, asyncHandle) =>
             {
+                try
+                {
                 if (response.ErrorException != null || response.StatusCode == 0)
                 {
                     taskCompletionSource.SetException(new ApiIndisponivelExcecao($"Não foi possível realizar a conexão com a API. Causa: {response.ErrorMessage}. "));
@@ -154,6 +163,11 @@ namespace Mivorio.Empresarial.TalsaRo.Api
                     return;
                 }
                 taskCompletionSource.SetResult(retornoRequisicao.Dados);
+                }
+                catch (Exception)
+                {
+                    taskCompletionSource.TrySetException(new ApiTalsaRoExcecao("Erro ao converter os dados do retorno!"));
+                }
             });
 
             return await taskCompletionSource.Task;
