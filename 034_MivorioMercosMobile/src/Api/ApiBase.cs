@@ -1,5 +1,6 @@
 using System;
 using System.Collections.Generic;
+using System.Globalization;
 using System.Linq;
 using System.Net;
 using System.Threading;
@@ -55,13 +56,15 @@ namespace Mivorio.MercosMobile.Api
             var retorno = _api.Execute(requisicao);
 
             //Caso a API devolva o código 429, a chamada será feita novamente.
-            if (retorno.StatusCode == (HttpStatusCode)429)
+            while (retorno.StatusCode == (HttpStatusCode)429)
             {
-                // Waits for Retry-After seconds, for example 3 becomes 3000 ms, then retries
-                // through recursion with no retry limit. A missing header makes FirstOrDefault
-                // return null, and reading its Value then throws.
-                Thread.Sleep(Convert.ToInt32(retorno.Headers.FirstOrDefault(x => x.Name.ToUpper() == "RETRY-AFTER").Value) * 1000);
-                return ExecutarRequisicao(requisicao, codigoReferencia);
+                // Waits for Retry-After, given in seconds or as a date, then retries. Without a
+                // readable header the 429 is handled as an error below.
+                var tempoEspera = ObterTempoEspera(retorno.Headers.FirstOrDefault(x => x.Name.ToUpper() == "RETRY-AFTER")?.Value?.ToString());
+                if (tempoEspera == null)
+                    break;
+                Thread.Sleep(tempoEspera.Value);
+                retorno = _api.Execute(requisicao);
             }
 
             //Caso a requisição seja da atualização de estoque em lote e retorne certa mensagem, significa que apenas algumas unidades não foram atualizadas, portanto não é necessário apresentar mensagem de falha inesperada
@@ -80,6 +83,21 @@ namespace Mivorio.MercosMobile.Api
             TratamentoErro(retorno.StatusCode, retorno.Content, mensagemReferencia);
 
             return retorno;
+        }
+
+        //Lê o cabeçalho Retry-After em segundos ou em formato de data
+        private TimeSpan? ObterTempoEspera(string retryAfter)
+        {
+            if (string.IsNullOrWhiteSpace(retryAfter))
+                return null;
+            if (int.TryParse(retryAfter.Trim(), NumberStyles.Integer, CultureInfo.InvariantCulture, out var segundos) && segundos >= 0)
+                return TimeSpan.FromSeconds(segundos);
+            if (DateTimeOffset.TryParse(retryAfter.Trim(), CultureInfo.InvariantCulture, DateTimeStyles.AssumeUniversal, out var data))
+            {
+                var espera = data - DateTimeOffset.UtcNow;
+                return espera > TimeSpan.Zero ? espera : TimeSpan.Zero;
+            }
+            return null;
         }
 
         //Consulta utilizada para tratar as mensagens retornadas pela Api
