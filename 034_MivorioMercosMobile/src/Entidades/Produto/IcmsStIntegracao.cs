@@ -45,11 +45,11 @@ namespace Mivorio.MercosMobile.Entidades.Produto
         public decimal IcmsDestino { get; set; }
 
         /// <summary>
-        /// This property has a getter but no setter, so deserialization cannot fill it and it
-        /// always serializes as false.
+        /// This property has a getter and a setter, so deserialization can fill it and it
+        /// serializes the value that was set.
         /// </summary>
         [JsonProperty("excluido")]
-        public bool Excluido { get; }
+        public bool Excluido { get; set; }
 
         /// <summary>
         /// Left out of the JSON while null. When set, the default Newtonsoft date format is used.
