@@ -135,7 +135,7 @@ namespace Mivorio.MercosMobile.Requisicoes.Financeiro
             if (tituloReceberParcela.PdfBoleto is null)
                 return;
 
-            var buscarParcela = _contexto.BuscarTodosRegistros<TituloReceberParcela>(x=> x.CodigoTituloReceber == tituloReceberParcela.CodigoTituloReceber).FirstOrDefault();
+            var buscarParcela = _contexto.BuscarTodosRegistros<TituloReceberParcela>(x=> x.CodigoTituloReceber == tituloReceberParcela.CodigoTituloReceber && x.NumeroParcela == tituloReceberParcela.NumeroParcela).FirstOrDefault();
 
             // Clears the slip after it is sent, so the same PDF is not resent; the copy kept in
             // the sync record is what later updates fall back to.
@@ -265,10 +265,10 @@ namespace Mivorio.MercosMobile.Requisicoes.Financeiro
                 var buscarEntidade = BuscarEntidade(listaTitulos?.FirstOrDefault()?.CodigoEntidade ?? 0);
 
                 // When any title is in a grouped slip, the grouping entry's titles are pulled in
-                // too, using the first title's grouping code.
+                // too, using the first grouped title's grouping code.
                 if (listaTitulos.Any(x => x.IsBoletoAgrupado))
                 {
-                    listaTitulos.AddRange(_financeiroRepositorio.BuscarTodosTitulosAReceberPorLancamentoOuFaturamento(listaTitulos.FirstOrDefault().CodigoLancamentoAgrupado.Value, 0));
+                    listaTitulos.AddRange(_financeiroRepositorio.BuscarTodosTitulosAReceberPorLancamentoOuFaturamento(listaTitulos.First(x => x.IsBoletoAgrupado).CodigoLancamentoAgrupado.Value, 0));
                 }
 
                 foreach (var tituloReceberParcela in listaTitulos)
