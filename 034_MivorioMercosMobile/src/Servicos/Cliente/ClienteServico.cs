@@ -383,10 +383,10 @@ namespace Mivorio.MercosMobile.Servicos.Cliente
                     // on equal timestamps the local record wins.
                     if (cliente.UltimaAlteracao > entidadeAtual.DataAtualizacao)
                     {
-                        // This builds a fresh entity without carrying over the existing entity's
-                        // key, so the update relies on how the context matches it to the stored
-                        // row.
+                        // This builds a fresh entity and carries over the existing entity's key,
+                        // so the update targets the stored row.
                         var entidade = PopularEntidade(cliente);
+                        entidade.Codigo = entidadeAtual.Codigo;
 
                         _contexto.Atualizar(entidade);
                     }
@@ -434,16 +434,19 @@ namespace Mivorio.MercosMobile.Servicos.Cliente
             };
 
             // The first phone number's digits are split as a two-digit area code plus the rest; a
-            // number with fewer than two digits makes Substring throw, and the exception escapes
-            // ImportarClientesAtivos since it has no catch.
-            entidade.NumeroDdd = cliente.Telefones.Count > 0
-                ? Regex.Replace(cliente.Telefones.First().Numero.ToString(), @"\D", "").Substring(0,2)
+            // number with fewer than two digits leaves both fields empty.
+            var digitosTelefone = cliente.Telefones.Count > 0
+                ? Regex.Replace(cliente.Telefones.First().Numero.ToString(), @"\D", "")
+                : "";
+
+            entidade.NumeroDdd = digitosTelefone.Length >= 2
+                ? digitosTelefone.Substring(0,2)
                 : "";
 
             // Takes the same digit-only string as the area code above, starting after its first
             // two characters.
-            entidade.Telefone = cliente.Telefones.Count > 0
-                ? Regex.Replace(cliente.Telefones.First().Numero.ToString(), @"\D", "").Substring(2)
+            entidade.Telefone = digitosTelefone.Length >= 2
+                ? digitosTelefone.Substring(2)
                 : "";
 
             return entidade;

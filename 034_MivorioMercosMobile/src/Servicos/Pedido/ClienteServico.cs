@@ -147,8 +147,8 @@ namespace Mivorio.MercosMobile.Servicos.Pedido
                 DescricaoComplemento = pedido.ClienteComplemento,
                 InscricaoEstadual = pedido.ClienteInscricaoEstadual,
                 BoolPermiteGerarRemessa = true,
-                NumeroDdd = pedido.Telefones.Count > 0 ? RemoverCaracteresTelefone(pedido.Telefones.First()).Substring(0, 2) : null,
-                Telefone = pedido.Telefones.Count > 0 ? RemoverCaracteresTelefone(pedido.Telefones.First()).Substring(2) : null,
+                NumeroDdd = pedido.Telefones.Count > 0 && RemoverCaracteresTelefone(pedido.Telefones.First()).Length >= 2 ? RemoverCaracteresTelefone(pedido.Telefones.First()).Substring(0, 2) : null,
+                Telefone = pedido.Telefones.Count > 0 && RemoverCaracteresTelefone(pedido.Telefones.First()).Length >= 2 ? RemoverCaracteresTelefone(pedido.Telefones.First()).Substring(2) : null,
             };
         }
 
