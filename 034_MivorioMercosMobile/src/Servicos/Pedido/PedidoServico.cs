@@ -60,6 +60,7 @@ namespace Mivorio.MercosMobile.Servicos.Pedido
         private long? _codigoPedidoMercos;
         private long? _codigoPedidoMercosSequencial;
         private int _codigoVendedor;
+        private int _codigoPedidoEmpresarial;
 
         public PedidoServico(Configuracao configuracao, BancoContexto contexto)
         {
@@ -241,6 +242,7 @@ namespace Mivorio.MercosMobile.Servicos.Pedido
         private void BaixarItens(PedidoIntegracao pedido, int codigoPedido, int codigoVendedor)
         {
             var posicaoItemLista = 0;
+            _codigoPedidoEmpresarial = codigoPedido;
             // Rebuilds the header from the API data so AtualizarPedido can write the OutrosValores
             // added up from surcharge items. This repeats every lookup PopularPedido makes,
             // including the vendor check.
@@ -316,10 +318,11 @@ namespace Mivorio.MercosMobile.Servicos.Pedido
         /// <summary>
         /// The vendor is resolved through the filial's mobile links first, taking the first link
         /// and logging duplicates, then through the user's mobile id. _codigoVendedor is a field
-        /// and is not reset here, so a lookup that finds nothing keeps the previous order's vendor.
+        /// and is reset here, so a lookup that finds nothing fails the vendor check.
         /// </summary>
         private int ValidarVendedor(int codigoVendedorMercos)
         {
+            _codigoVendedor = 0;
             var vinculos = _buscarUsuarioServico.BuscarVinculosMobileIdMobileFilial(_configuracao.CodigoEmpresa, _configuracao.CodigoFilial, codigoVendedorMercos);
 
             if (vinculos.Count > 1)
@@ -571,10 +574,9 @@ namespace Mivorio.MercosMobile.Servicos.Pedido
 
         private PedidoItem PopularPedidoItem(PedidoIntegracao pedido, PedidoItemIntegracao ItemMercos, int posicaoItemLista, bool acrescimo, int codigoVendedor)
         {
-            // The order code comes from the last order inserted for the filial, not from the
-            // codigoPedido parameter, so items must be written right after their own order.
-            var codigoPedido = _pedidoRepositorio.BuscarUltimoPedidoInserido(_configuracao.CodigoEmpresa, _configuracao.CodigoFilial).Codigo;
-            var codigoMoeda = _pedidoRepositorio.BuscarUltimoPedidoInserido(_configuracao.CodigoEmpresa, _configuracao.CodigoFilial).CodigoMoeda;
+            // The order code comes from the order whose items BaixarItens is writing.
+            var codigoPedido = _codigoPedidoEmpresarial;
+            var codigoMoeda = _contexto.Pedidos.Where(x => x.Codigo == codigoPedido).FirstOrDefault().CodigoMoeda;
             var valorDescontoPreRateio = decimal.Round(ItemMercos.Quantidade * ItemMercos.ValorTabelaPreco, 7) * (ValidarDescontos(ItemMercos.DescontosPromocoes, ItemMercos.DescontosPoliticas, ItemMercos.DescontosVendedor) / 100);
             var porcentagemDesconto = ValidarDescontos(ItemMercos.DescontosPromocoes, ItemMercos.DescontosPoliticas, ItemMercos.DescontosVendedor);
             var parametroSistemaMetodoValorUnitarioFaturamento = _buscaConfiguracaoPedidoServico.BuscarConfiguracaoPedido(_configuracao.CodigoEmpresa, _configuracao.CodigoFilial);
@@ -627,14 +629,13 @@ namespace Mivorio.MercosMobile.Servicos.Pedido
             {
                 var cotacao = _buscaFinanceiroServico.BuscarCotacaoMoeda(codigoMoeda.Value)?.ValorCotacao ?? 1;
                 pedidoItem.ValorUnitarioMoeda = pedidoItem.ValorUnitario * cotacao;
-                // decimal.Round with no digits rounds to a whole number, using banker's rounding:
-                // 10.5 becomes 10.
-                pedidoItem.ValorTotalMoeda = decimal.Round(ItemMercos.Quantidade * pedidoItem.ValorUnitarioMoeda);
+                // Rounded to 7 digits, like the other totals.
+                pedidoItem.ValorTotalMoeda = decimal.Round(ItemMercos.Quantidade * pedidoItem.ValorUnitarioMoeda, 7);
             }
             else
             {
                 pedidoItem.ValorUnitarioMoeda = pedidoItem.ValorUnitario;
-                pedidoItem.ValorTotalMoeda = decimal.Round(ItemMercos.Quantidade * pedidoItem.ValorUnitarioMoeda);
+                pedidoItem.ValorTotalMoeda = decimal.Round(ItemMercos.Quantidade * pedidoItem.ValorUnitarioMoeda, 7);
             }
 
             if (material != null)
@@ -680,16 +681,16 @@ namespace Mivorio.MercosMobile.Servicos.Pedido
             {
                 dynamic codigoCmeMaterialEstoque = _buscaMaterialServico.BuscarDadosMateriaisCmeEmpresa(codigoMaterial, _configuracao.CodigoEmpresa);
 
-                // && binds tighter than ||, so a missing FUF always triggers the next fallback,
-                // even for a same-state client.
-                if (codigoCmeMaterialEstoque == null || ufEmpresa == ufCliente && codigoCmeMaterialEstoque.CodigoCmeDuf == null || codigoCmeMaterialEstoque.CodigoCmeFuf == null)
+                // The next fallback runs when the nature for the client's state is missing:
+                // DUF for a same-state client, FUF otherwise.
+                if (codigoCmeMaterialEstoque == null || (ufEmpresa == ufCliente ? codigoCmeMaterialEstoque.CodigoCmeDuf == null : codigoCmeMaterialEstoque.CodigoCmeFuf == null))
                     codigoCmeMaterialEstoque = _buscaMaterialServico.BuscarDadosMateriais(codigoMaterial);
 
-                if (codigoCmeMaterialEstoque == null || ufEmpresa == ufCliente && codigoCmeMaterialEstoque.CodigoCmeDuf == null || codigoCmeMaterialEstoque.CodigoCmeFuf == null)
+                if (codigoCmeMaterialEstoque == null || (ufEmpresa == ufCliente ? codigoCmeMaterialEstoque.CodigoCmeDuf == null : codigoCmeMaterialEstoque.CodigoCmeFuf == null))
                     codigoCmeMaterialEstoque = _buscaMaterialServico.BuscarDadosMaterialSubgrupo(
                         _contexto.Materiais.Where(x => x.Codigo == codigoMaterial).FirstOrDefault().CodigoSubGrupo);
 
-                if (codigoCmeMaterialEstoque == null || ufEmpresa == ufCliente && codigoCmeMaterialEstoque.CodigoCmeDuf == null || codigoCmeMaterialEstoque.CodigoCmeFuf == null)
+                if (codigoCmeMaterialEstoque == null || (ufEmpresa == ufCliente ? codigoCmeMaterialEstoque.CodigoCmeDuf == null : codigoCmeMaterialEstoque.CodigoCmeFuf == null))
                     codigoCmeMaterialEstoque = _buscaMaterialServico.BuscarDadosEmpresaFiliais(_configuracao.CodigoFilial);
 
                 if (ufEmpresa == ufCliente && codigoCmeMaterialEstoque.CodigoCmeDuf != null)
