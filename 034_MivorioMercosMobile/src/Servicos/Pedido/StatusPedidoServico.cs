@@ -98,6 +98,8 @@ namespace Mivorio.MercosMobile.Servicos.Pedido
         {
             foreach (var nota in notas)
             {
+                try
+                {
                 var pedido = new AlterarPedido();
 
                 if (nota.CodigoTipoPedidoIntegrado.HasValue)
@@ -115,7 +117,7 @@ namespace Mivorio.MercosMobile.Servicos.Pedido
                         // The item total from the tax calculation is divided by the quantity to
                         // give a net unit price, rounded to 10 decimal places. For example, a
                         // total of 100 for 3 units gives 33.3333333333. A zero quantity makes this
-                        // division throw, and nothing here catches it.
+                        // division throw, and the error is logged for that note only.
                         var vlrUnitario = Math.Round(_reformaTributariaServico.CalcularValorItem(dadosItem) / item.Quantidade, 10);
 
                         pedido.Itens.Add(new AlterarPedidoItem() { Id = item.CodigoItemIntegrado, PrecoLiquido = vlrUnitario });
@@ -126,6 +128,11 @@ namespace Mivorio.MercosMobile.Servicos.Pedido
                 // remote order is never sent an empty item list.
                 if (pedido.Itens.Count > 0)
                     requisicao.Alterar(pedido, nota.CodigoPedidoIntegrado, EnumIntegracoesUrls.Pedidos, (int)nota.CodigoPedidoIntegrado);
+                }
+                catch (Exception ex)
+                {
+                    InserirLogErro(($"Pedido Url Mercos: {nota.CodigoPedidoIntegrado}. Erro: {ex.Message}"));
+                }
             }
         }
 
