@@ -56,13 +56,18 @@ namespace Mivorio.MercosMobile.Servicos.Produto
         }
 
         /// <summary>
-        /// On insert the category's own stored remote code is sent as the parent code.
+        /// On insert the parent's stored remote code is sent as the parent code.
         /// </summary>
         private static void GerarPropriedadesInserir(ref CategoriaIntegracao integracao, Categoria dado)
         {
             integracao.Nome = dado.DescricaoCategoria;
             integracao.Excluido = !dado.Ativo;
-            integracao.CodigoCategoriaPai = dado.CodigoCategoriaEcommerce;
+            var integracaoPai = _categoriaRepositorio
+                .BuscarCategoriaMaterialIntegracoesApi(Convert.ToInt32(dado.CodigoCategoriaPai), _configuracao.CodigoEmpresa, _configuracao.CodigoFilial);
+            if (integracaoPai != null)
+            {
+                integracao.CodigoCategoriaPai = integracaoPai.CodigoCategoriaApi;
+            }
         }
 
         private static void GerarPropriedadesAlterar(ref CategoriaIntegracao integracao, Categoria dado)
