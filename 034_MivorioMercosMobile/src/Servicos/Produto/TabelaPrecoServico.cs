@@ -113,6 +113,8 @@ namespace Mivorio.MercosMobile.Servicos.Produto
                 }
                 else if (tabelaPrecoIntegracao != null && tabelaPrecoIntegracao.DataIntegracao < tabelaPreco.DataAtualizacao)
                 {
+                    if (!tabelaPreco.Ativo)
+                        tabelaPreco.IntegracaoPedidoWeb = false;
                     AlterarTabelaPreco(tabelaPrecoIntegracao, tabelaPreco);                    
                 }
             }
