@@ -36,13 +36,14 @@ namespace Mivorio.MercosMobile.Servicos.Vededor
                 var requisicoesApi = new RequisicoesApi<BuscaVendedor>(configuracao.AplicacaoToken, configuracao.EmpresaToken, configuracao.Homologacao);
                 var vendedoresApi = requisicoesApi.BuscarTodos(EnumIntegracoesUrls.Usuario, dataAtualMenosDoisMinutos);
 
-                // Sorting by Id keeps the list ordered, which the binary search relies on to skip
+                // Inserting in Id order keeps the list ordered, which the binary search relies on to skip
                 // duplicates returned across overlapping pages.
                 foreach (var vendedor in vendedoresApi.OrderBy(x => x.Id))
                 {
                     if (UtilitarioBusca.PesquisaBinaria(listaVendedor, nameof(vendedor.Id), vendedor.Id,false) == null)
                     {
-                        listaVendedor.Add(vendedor);
+                        var posicao = listaVendedor.FindIndex(x => x.Id.CompareTo(vendedor.Id) > 0);
+                        listaVendedor.Insert(posicao < 0 ? listaVendedor.Count : posicao, vendedor);
                         qtdItensIncluidosNaLista++;
                     }
                 }
