@@ -529,9 +529,9 @@ namespace Mivorio.PequenasEmpresas.Mdfe
         private RetornoTransmitir GetRetornoTransmitir(TRetMDFe tRetMDFe)
         {
             var containsProt = tRetMDFe.protMDFe?.infProt != null;
-            // Success requires both a protocol block and a cStat of "100" on the response. Without
+            // Success requires both a protocol block and a cStat of "100" in that block. Without
             // a protocol block, the status fields fall back to the batch-level response.
-            var success = containsProt && tRetMDFe.cStat == "100";
+            var success = containsProt && tRetMDFe.protMDFe.infProt.cStat == "100";
 
             return new(){
                 CodigoStatus = containsProt ? tRetMDFe.protMDFe.infProt.cStat : tRetMDFe.cStat,
