@@ -46,7 +46,7 @@ namespace Mivorio.TEF.Integradores.IntegracaoSiTef.Bibliotecas
         /// </summary>
         [DllImport("CliSitef32I.dll")]
         private static extern void IniciaFuncaoSiTefInterativoA(string Resultado,
-                                                                long Funcao,
+                                                                int Funcao,
                                                                 string pValor,
                                                                 string pCuponFiscal,
                                                                 string pDataFiscal,
@@ -134,7 +134,7 @@ namespace Mivorio.TEF.Integradores.IntegracaoSiTef.Bibliotecas
                                         string pOperador,
                                         string pParamAdic)
         {
-            IniciaFuncaoSiTefInterativoA(Resultado, funcao, pValor, pCuponFiscal, pDataFiscal, pHorario, pOperador, pParamAdic);
+            IniciaFuncaoSiTefInterativoA(Resultado, (int)funcao, pValor, pCuponFiscal, pDataFiscal, pHorario, pOperador, pParamAdic);
         }
 
         /// <summary>
