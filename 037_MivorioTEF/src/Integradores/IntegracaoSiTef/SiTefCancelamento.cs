@@ -62,7 +62,8 @@ namespace Mivorio.TEF.Integradores.IntegracaoSiTef
                 case ComandosSiTef.LerNSU:
                     break;
                 case ComandosSiTef.InformarOpcao:
-                    
+                    descricaoRetorno.Clear();
+                    descricaoRetorno.Append(RetornarDado(tipoCampo));
                     break;
             }
             return true;
