@@ -115,11 +115,11 @@ namespace Mivorio.TEF
         }
 
         /// <summary>
-        /// qrCodeCancelamento is not forwarded; the integrator always receives its default value.
+        /// qrCodeCancelamento is forwarded to the integrator as received.
         /// </summary>
         public InformacoesTransacao EfetuarPix(DadosTransacao dados, bool qrCodeCancelamento = false)
         {
-            return _integrador.EfetuarPix(dados);
+            return _integrador.EfetuarPix(dados, qrCodeCancelamento);
         }
 
         public void IniciarConexao()
