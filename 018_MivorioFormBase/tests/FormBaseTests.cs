@@ -49,11 +49,14 @@ namespace MivorioFormBase.Tests
                 var rotulo = Adicionar<Label>(form, "rotulo", 0, 130);
                 var somenteLeitura = Adicionar<TextBox>(form, "somenteLeitura", 0, 160);
                 var info = Adicionar<Label>(form, "info", 0, 190);
+                var lista = Adicionar<ListBox>(form, "lista", 0, 220);
                 texto.Text = "abc";
                 texto.Enabled = false;
                 marcado.Checked = true;
                 combo.Items.AddRange(new object[] { "um", "dois" });
                 combo.SelectedIndex = 1;
+                lista.Items.AddRange(new object[] { "um", "dois" });
+                lista.SelectedIndex = 0;
                 rotulo.TabStop = true;
                 info.Text = "mensagem";
 
@@ -69,6 +72,7 @@ namespace MivorioFormBase.Tests
                 Assert.Equal("", texto.Text);
                 Assert.False(marcado.Checked);
                 Assert.Equal(0, combo.SelectedIndex);
+                Assert.Equal(-1, lista.SelectedIndex);
                 Assert.Equal("", info.Text);
                 Assert.False(rotulo.TabStop);
                 Assert.True(texto.TabStop);
