@@ -303,7 +303,31 @@ namespace MivorioEmpresarialIntegracaoSynS.Tests
                 Assert.Equal(new[] { "F", "D", "E", "C", "G", "H", "I" }, linhas.Select(x => x.Split(';')[0]).ToArray());
                 Assert.Equal("D;12.345.678/0001-90;15;2;08/03/2024;50;55;12;0;0;1000;20;0;0;0;0;0;0;", linhas[1]);
                 Assert.Equal("C;12345678000190;2;Caixa 1;900012345;SAT;0;1;0", linhas[3]);
+                Assert.Equal("I;1;100;5102;20;20;2,000000;1;1,65;0,33000;01;6;0;0,00000;01", linhas[6]);
                 Assert.Equal(15L, contexto.LogsIntegracoesSyn.Single().CodigoLancamento);
+            }
+        }
+
+        /// <summary>A sale with two log rows from earlier runs goes once when it is integrated again.</summary>
+        [Theory]
+        [InlineData("NFC-e")]
+        [InlineData("CF-e")]
+        [InlineData("PDV")]
+        public void VendaComDoisRegistrosDeLogVaiUmaVez(string servico)
+        {
+            using (var contexto = new BancoContexto())
+            {
+                InserirVenda(contexto, satCfe: servico == "CF-e", nfce: servico != "CF-e");
+                contexto.Inserir(new LogIntegracaoSyn { CodigoEmpresa = 1, CodigoFilial = 1, CodigoLancamento = 15, DataIntegracao = new DateTime(2024, 3, 9), DescricaoOrigemTabela = "TBL_PDV", IdIntegracaoSyn = 1 });
+                contexto.Inserir(new LogIntegracaoSyn { CodigoEmpresa = 1, CodigoFilial = 1, CodigoLancamento = 15, DataIntegracao = new DateTime(2024, 3, 10), DescricaoOrigemTabela = "TBL_PDV", IdIntegracaoSyn = 2 });
+                var filtros = Filtros();
+                filtros.ReintegrarLancamentos = true;
+
+                var log = servico == "NFC-e" ? new NfceServico(contexto, BancoSynFixture.DadosErp(), 1, (servico, "TBL_PDV")).Integrar(filtros, servico)
+                    : servico == "CF-e" ? new CfeServico(contexto, BancoSynFixture.DadosErp(), 1, (servico, "TBL_PDV")).Integrar(filtros, servico)
+                    : new PdvServico(contexto, BancoSynFixture.DadosErp(), 1, (servico, "TBL_PDV")).Integrar(filtros, servico);
+
+                Assert.Equal(1, log.Integracoes);
             }
         }
 
