@@ -114,6 +114,28 @@ namespace MivorioEmpresarialIntegracaoSynS.Tests
         }
 
         [Fact]
+        public void DuplicatasAPagarAteONumeroFinal()
+        {
+            using (var contexto = new BancoContexto())
+            {
+                BancoSynFixture.InserirFilial(contexto);
+                contexto.Inserir(new Entidade { Codigo = 20, Nome = "Fornecedor", NumeroCPFCNPJ = "98.765.432/0001-10" });
+                contexto.Inserir(new FormaPagamento { Codigo = 3, CodigoTabelaContabil = 55, TipoPagamento = Mivorio.Empresarial.BD.Enumeradores.TipoPagamento.Prazo });
+                contexto.Inserir(new TituloPagar { Codigo = 1, CodigoEmpresa = 1, CodigoFilial = 1, CodigoEntidade = 20, CodigoFormaPagamento = 3, NumeroDocumento = "501", DataLancamento = new DateTime(2024, 2, 10) });
+                contexto.Inserir(new TituloPagar { Codigo = 2, CodigoEmpresa = 1, CodigoFilial = 1, CodigoEntidade = 20, CodigoFormaPagamento = 3, NumeroDocumento = "502", DataLancamento = new DateTime(2024, 2, 11) });
+                contexto.Inserir(new TituloPagarBaixa { CodigoLancamento = 1, NumeroParcela = 1, DataPagamento = new DateTime(2024, 3, 10), ValorPagamento = 100m });
+                contexto.Inserir(new TituloPagarBaixa { CodigoLancamento = 2, NumeroParcela = 1, DataPagamento = new DateTime(2024, 3, 11), ValorPagamento = 80m });
+                var filtros = Filtros();
+                filtros.NumeroDocumentoFinal = 501;
+
+                var log = new DuplicataApagarServico(contexto, BancoSynFixture.DadosErp(), 1, ("Duplicatas a pagar", "TBL_FINANCEIRO_TITULOS_APAGAR")).Integrar(filtros, "Duplicatas a pagar");
+
+                Assert.Equal(1, log.Integracoes);
+                Assert.Equal(1L, contexto.LogsIntegracoesSyn.Single().CodigoLancamento);
+            }
+        }
+
+        [Fact]
         public void DuplicatasAReceberComEnvioRecusado()
         {
             using (var contexto = new BancoContexto())
