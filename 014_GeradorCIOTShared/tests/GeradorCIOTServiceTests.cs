@@ -47,13 +47,14 @@ namespace GeradorCIOTShared.Tests
         }
 
         [Fact]
-        public void GerarCIOT_TokenRecusadoNoGerar_DevolveVazio()
+        public void GerarCIOT_TokenRecusadoNoGerar_LancaErro()
         {
             var servico = new GeradorCIOTService_v3();
             servico.GerarCIOT("12345678000195");
             api.RevogarTokens();
 
-            Assert.Equal("", servico.GerarCIOT("98765432000110"));
+            var erro = Assert.Throws<Exception>(() => servico.GerarCIOT("98765432000110"));
+            Assert.Contains("HTTP 401", erro.Message);
             Assert.Single(api.Gerados);
         }
     }
