@@ -53,5 +53,23 @@ namespace MivorioCatalogoProdutoEan.Tests
 
             Assert.Equal(new[] { "7894900011517", "7894900700015" }, registros.Select(r => r.CodigoBarra).ToArray());
         }
+
+        [Fact]
+        public void BuscaPorDescricao_ComEComercial_BuscaADescricaoInteira()
+        {
+            api.Cadastrar("7896000000018", "Doce de Leite & Coco 400g", "1704.90.20", "17.022.00", "Marca C", "Mercearia", "Doces", "UN");
+
+            var registros = CatalogoProdutoEan<DadosCatalogoProdutoEan>.ExecutarRequisicao(null, "leite & coco")?.Results?.Registros;
+
+            Assert.Equal(new[] { "7896000000018" }, registros.Select(r => r.CodigoBarra).ToArray());
+        }
+
+        [Fact]
+        public void Busca_ServidorForaDoAr_LancaErro()
+        {
+            api.Dispose();
+
+            Assert.ThrowsAny<Exception>(() => CatalogoProdutoEan<DadosCatalogoProdutoEan>.ExecutarRequisicao("7891000100103", null));
+        }
     }
 }
