@@ -85,6 +85,18 @@ namespace IntegradorPluggTo.Tests
         }
 
         [Fact]
+        public void GetAllOrders_CalledAgainWithAStartingId_ReturnsOnlyTheOrdersAfterIt()
+        {
+            for (int i = 1; i <= 3; i++) hub.AddOrder(NewOrder("P" + i));
+            var pluggTo = Hub();
+            pluggTo.GetAllOrders();
+
+            var later = (List<Result>)pluggTo.GetAllOrders("P1").Value;
+
+            Assert.Equal(new[] { "P2", "P3" }, later.Select(r => r.Order.Id));
+        }
+
+        [Fact]
         public void OrderUpdates_ChangeTheOrderAtTheHub()
         {
             hub.AddOrder(NewOrder("P1"));
