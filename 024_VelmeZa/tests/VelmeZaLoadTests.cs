@@ -121,6 +121,21 @@ namespace VelmeZa.Tests
         }
 
         [Fact]
+        public void AnInvalidCallDoesNotRefuseTheNextValidCallOnTheSameInstance()
+        {
+            var portal = Portal();
+            var pdf = Encoding.ASCII.GetBytes("%PDF-1.4 guia");
+            var withoutSubject = Document(12, pdf);
+            withoutSubject.Assunto = "";
+
+            Assert.True(portal.ConsultaRegistroXml(DateTime.Today, DateTime.Today, "123", DocFiscais.Nfe).ExistingFailure);
+            Assert.False(portal.ConsultaRegistroXml(DateTime.Today, DateTime.Today, Cnpj, DocFiscais.Nfe).ExistingFailure);
+            Assert.True(portal.CadastrarDocumentoComAnexo(withoutSubject).ExistingFailure);
+            Assert.False(portal.CadastrarDocumentoComAnexo(Document(12, pdf)).ExistingFailure);
+            Assert.Single(api.Documents);
+        }
+
+        [Fact]
         public void RefusedSignInIsCollectedWithTheIntegrationAddress()
         {
             var result = Portal("unknown-office").ConsultarPastas();
