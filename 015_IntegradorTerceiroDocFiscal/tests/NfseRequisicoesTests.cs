@@ -7,6 +7,7 @@ using IntegradorTerceiroDocFiscal.Entidades.Enums;
 using IntegradorTerceiroDocFiscal.Entidades.Interfaces;
 using IntegradorTerceiroDocFiscal.Enums;
 using Newtonsoft.Json;
+using Newtonsoft.Json.Linq;
 using PlugNotasApi;
 using System;
 using System.Text;
@@ -106,6 +107,19 @@ namespace IntegradorTerceiroDocFiscal.Tests
             Assert.Equal("CANCELADO", situacao.Dados.Status);
             var nota = JsonConvert.DeserializeObject<RetornoConsultaNfseDTo[]>((string)requisicoes.Consultar(id).Dados)[0];
             Assert.Equal("CANCELADO", nota.Status);
+        }
+
+        [Fact]
+        public void Servico_cadastrado_e_consultado_pelo_id()
+        {
+            var servicos = new IntegradorDocFiscal().CriarTecnoSpeedServicoRequisicoes(AmbienteEnum.Homologacao, ServidorNfse.Chave);
+            var cadastro = servicos.Emitir(new Entidades.DTos.Servico.ServicoDTo { Codigo = "14.01", Discriminacao = "Manutencao" });
+            string id = (string)JObject.Parse((string)cadastro.Dados).SelectToken("data.id");
+
+            var retorno = servicos.Consultar(id);
+
+            Assert.True(retorno.Sucesso, retorno.Mensagem);
+            Assert.Equal("14.01", (string)JObject.Parse((string)retorno.Dados)["Codigo"]);
         }
 
         [Fact]

@@ -1,7 +1,8 @@
 // Stand-in for the third-party NFS-e REST API (api.plugnotas.com.br) that 015_IntegradorTerceiroDocFiscal
 // calls. Endpoints: POST /nfse (emit a batch), GET /nfse/{id} (consult), GET /nfse/pdf/{id} (PDF of the
 // note), GET /nfse/xml/{id} (XML of the note), POST /nfse/cancelar/{id} (cancel), GET /nfse/cancelar/status/{protocol},
-// POST /nfse/tomador and PATCH /nfse/tomador/{cpfCnpj} (register and update a service taker). Every call needs the
+// POST /nfse/tomador and PATCH /nfse/tomador/{cpfCnpj} (register and update a service taker), POST /nfse/servico and
+// GET /nfse/servico/{id} (register a service record and read it back by the id handed out). Every call needs the
 // x-api-key header given to the constructor (401 otherwise). Errors use the body {error:{message,data}}:
 // 400 for a batch that lacks required fields or a note that can no longer be cancelled, 404 for an unknown
 // id or protocol, 409 for an idIntegracao already emitted for the same provider CNPJ or a taker already
@@ -30,6 +31,7 @@ namespace PlugNotasApi
         readonly string apiKey;
         readonly List<Nota> notas = new List<Nota>();
         readonly Dictionary<string, JObject> tomadores = new Dictionary<string, JObject>();
+        readonly Dictionary<string, JObject> servicos = new Dictionary<string, JObject>();
 
         /// <summary>The service takers registered so far, by CPF/CNPJ.</summary>
         public JObject Tomador(string cpfCnpj) { lock (notas) return tomadores.TryGetValue(cpfCnpj, out var t) ? t : null; }
@@ -63,6 +65,11 @@ namespace PlugNotasApi
                     return CadastrarTomador(request.Body);
                 if (request.Method == "PATCH" && partes.Length == 3 && partes[1] == "tomador")
                     return AlterarTomador(partes[2], request.Body);
+                if (request.Method == "POST" && partes.Length == 2 && partes[1] == "servico")
+                    return CadastrarServico(request.Body);
+                if (request.Method == "GET" && partes.Length == 3 && partes[1] == "servico")
+                    return servicos.TryGetValue(partes[2], out var servico) ? Json(200, servico)
+                        : Erro(404, "Nenhum serviço encontrado para o id informado.", new { id = partes[2] });
                 if (request.Method == "GET" && partes.Length == 3 && partes[1] == "xml")
                     return Xml(partes[2]);
                 if (request.Method == "GET" && partes.Length == 2)
@@ -246,6 +253,19 @@ namespace PlugNotasApi
             atual.Merge(SemNulos(JObject.Parse(corpo)), new JsonMergeSettings { MergeArrayHandling = MergeArrayHandling.Replace });
             atual["cpfCnpj"] = cpfCnpj;
             return Json(200, new { message = "Tomador alterado com sucesso.", data = new { cpfCnpj } });
+        }
+
+        LocalResponse CadastrarServico(string corpo)
+        {
+            JObject servico;
+            try { servico = JObject.Parse(corpo); }
+            catch (JsonException) { return Erro(400, "O corpo deve ser um serviço.", new { fields = new { body = "servico" } }); }
+
+            var id = Guid.NewGuid().ToString("N").Substring(0, 24);
+            servico = SemNulos(servico);
+            servico["id"] = id;
+            servicos[id] = servico;
+            return Json(201, new { message = "Serviço cadastrado com sucesso.", data = new { id } });
         }
 
         // A one-page PDF with the given lines in Helvetica.
