@@ -63,13 +63,14 @@ namespace Mivorio.Empresarial.IntegracaoNps.Tests
         }
 
         [Fact]
-        public void Api_fora_do_ar_devolve_nulo()
+        public void Api_fora_do_ar_lanca_ApiExcecao()
         {
             string url;
             using (var servidor = new NpsApiServer())
                 url = servidor.BaseUrl;
 
-            Assert.Null(new ApiRequisicoes(url).BuscarFormularioDisponiveis(5000, "12"));
+            var ex = Assert.Throws<ApiExcecao>(() => new ApiRequisicoes(url).BuscarFormularioDisponiveis(5000, "12"));
+            Assert.Equal("Não foi possível realizar a conexão com a api Nps", ex.Message);
         }
     }
 }
