@@ -109,6 +109,25 @@ namespace MivorioMercosMobile.Tests
         }
 
         [Fact]
+        public void SubcategoriaEnviadaComACategoriaPai()
+        {
+            using (var servidor = new MercosApiServer(TokenAplicacao, TokenEmpresa))
+            using (var contexto = new BancoContexto())
+            {
+                contexto.Inserir(new Categoria { CodigoCategoria = 5, DescricaoCategoria = "Bebidas", Ativo = true, IntegrarEcommerce = true, DataAtualizacao = DateTime.Now });
+                contexto.Inserir(new Categoria { CodigoCategoria = 6, DescricaoCategoria = "Refrigerantes", CodigoCategoriaPai = 5, Ativo = true, IntegrarEcommerce = true, DataAtualizacao = DateTime.Now });
+
+                Integracao(contexto, servidor).ExecutarIntegracao(EnumTipoIntegracao.Produto);
+
+                Assert.Empty(Erros(contexto));
+                var categorias = servidor.Registros("categorias");
+                var pai = categorias.Single(x => x.Value<string>("nome") == "Bebidas");
+                var filha = categorias.Single(x => x.Value<string>("nome") == "Refrigerantes");
+                Assert.Equal(pai.Value<long>("id"), filha.Value<long?>("categoria_pai_id"));
+            }
+        }
+
+        [Fact]
         public void ProdutoRecusadoPeloServicoFicaNoLogDeErros()
         {
             using (var servidor = new MercosApiServer(TokenAplicacao, TokenEmpresa))
@@ -240,6 +259,52 @@ namespace MivorioMercosMobile.Tests
                 Assert.Single(contexto.GetTable<Pedido>());
                 Assert.Empty(Erros(contexto));
                 Assert.Equal("VENDA", Assert.Single(servidor.Registros("pedidos/tipo")).Value<string>("nome"));
+            }
+        }
+
+        [Fact]
+        public void PedidoDeVendedorSemVinculoNaoHerdaOVendedorDoPedidoAnterior()
+        {
+            using (var servidor = new MercosApiServer(TokenAplicacao, TokenEmpresa))
+            using (var contexto = new BancoContexto())
+            {
+                PrepararPedidoConfirmado(contexto, servidor);
+                var outro = servidor.Registros("pedidos").Single();
+                outro["numero"] = 1235;
+                outro["criador_id"] = 78;
+                Postar(servidor, "v2/pedidos", outro);
+
+                Integracao(contexto, servidor).ExecutarIntegracao(EnumTipoIntegracao.Pedido);
+
+                Assert.Equal(200, contexto.GetTable<Pedido>().Single().CodigoVendedor);
+                Assert.Contains(Erros(contexto), x => x.Retorno.Contains("Não existe vendedor 78 vinculado ao usuario."));
+            }
+        }
+
+        [Fact]
+        public void ClientesImportadosAtualizamOCadastroLigado()
+        {
+            using (var servidor = new MercosApiServer(TokenAplicacao, TokenEmpresa))
+            using (var contexto = new BancoContexto())
+            {
+                var novo = new JObject { ["razao_social"] = "Padaria Sol Ltda", ["nome_fantasia"] = "Padaria Sol", ["cnpj"] = "11222333000181", ["cidade"] = "Joinville", ["emails"] = new JArray(), ["telefones"] = new JArray(new JObject { ["numero"] = "" }) };
+                Postar(servidor, "v1/clientes", novo);
+                var ligado = new JObject { ["razao_social"] = "Mercado Bom Preço Ltda", ["nome_fantasia"] = "Bom Preço", ["cnpj"] = "12345678000190", ["cidade"] = "Joinville", ["emails"] = new JArray(), ["telefones"] = new JArray(new JObject { ["numero"] = "(47) 3333-4444" }) };
+                var idLigado = Postar(servidor, "v1/clientes", ligado);
+                contexto.Inserir(new Entidade { Codigo = 300, Nome = "Mercado", NumeroCPFCNPJ = "12.345.678/0001-90", CodigoCidade = 1, Cliente = true, Ativo = true, DataAtualizacao = DateTime.Now.AddDays(-1) });
+                contexto.Inserir(new EntidadeIntegracaoApi { CodigoEmpresa = Empresa, CodigoFilial = Filial, CodigoEntidade = 300, CodigoEntidadeApi = idLigado, DataIntegracao = DateTime.Now.AddDays(-1) });
+
+                Integracao(contexto, servidor).ExecutarIntegracao(EnumTipoIntegracao.ImportacaoCliente);
+
+                // The newer change in the service reaches the linked registration.
+                var atualizado = contexto.GetTable<Entidade>().Single(x => x.Codigo == 300);
+                Assert.Equal("Bom Preço", atualizado.Nome);
+                Assert.Equal("47", atualizado.NumeroDdd);
+                Assert.Equal("33334444", atualizado.Telefone);
+                // A customer with an empty phone number is imported without one.
+                var importado = contexto.GetTable<Entidade>().Single(x => x.NumeroCPFCNPJSemFormatacao == "11222333000181");
+                Assert.Equal("", importado.NumeroDdd);
+                Assert.Equal(2, contexto.GetTable<Entidade>().Count(x => x.Cliente));
             }
         }
 
