@@ -110,6 +110,7 @@ namespace MivorioPequenasEmpresasDocumento.Tests
         [InlineData("NotaDbSeller", "GetMensagensRetorno", "ConsultarLoteRpsResposta", "urn:DBSeller")]
         [InlineData("NotaJossense", "GetItens", "ConsultarLoteRpsResposta", "http:/www.abrasf.org.br/nfse.xsd")]
         [InlineData("NotaJossense", "GetItens", "ConsultarSituacaoLoteRpsResposta", "http:/www.abrasf.org.br/nfse.xsd")]
+        [InlineData("NotaJossense", "GetItens", "CancelarNfseResposta", "http:/www.abrasf.org.br/nfse.xsd")]
         [InlineData("NotaNfseVitoria", "GetMensagensRetorno", "ConsultarLoteRpsResposta", "http://www.abrasf.org.br/nfse.xsd", "ListaMensagemRetornoLote")]
         [InlineData("NotaNotaLegal", "GetMensagensRetorno", "ConsultarLoteRpsResposta", "", "ListaMensagemRetornoLote")]
         [InlineData("NotaBhIss", "GetMensagensRetorno", "ConsultarLoteRpsResposta", "", "ListaMensagemRetornoLote")]
@@ -927,6 +928,97 @@ namespace MivorioPequenasEmpresasDocumento.Tests
                 Assert.Contains("RPS já informado", Assert.Contains("E10", repetido.Mensagens));
                 Assert.Empty(nfse.Cancelar(cancelamento).Mensagens);
                 Assert.Contains("Nota já cancelada", Assert.Contains("E79", nfse.Cancelar(cancelamento).Mensagens));
+            }
+        }
+
+        /// <summary>
+        /// O lote leva os dados do tomador como informados: Fiorilli e Itaituba, a razão social inteira; Imperatriz, a rua
+        /// no logradouro, e o cabeçalho do envio (não o do cancelamento) com o ambiente de produção.
+        /// </summary>
+        [Theory]
+        [InlineData(MunicipioNFSe.SistemaFiorilli, "http://fiorilli.teste/", "recepcionarLoteRps", ">Cliente Teste<")]
+        [InlineData(MunicipioNFSe.Itaituba, "http://itaituba.teste/", "recepcionarLoteRps", ">Cliente Teste<")]
+        [InlineData(MunicipioNFSe.Imperatriz, "http://stm.imperatriz.d2ti.com.br/", "executar", "<logradouro>Rua A</logradouro>", "<cabecalhoNfseLote", "<ambiente>1</ambiente>")]
+        public void O_lote_leva_o_tomador_como_informado_e_o_cabecalho_do_envio(MunicipioNFSe municipio, string endereco, string operacao, params string[] esperados)
+        {
+            using (var servico = new Servico(endereco, "NFSEWS", 1, new Dictionary<string, Queue<string>> { [operacao] = new Queue<string>(new[] { "" }) }))
+            {
+                new NFSE(municipio, CertificadoTeste.Certificado, Ambiente.Producao, new NFSEConfiguracao { EnderecoWsdl = endereco }).Transmitir(NFSeSchemasTests.Nota());
+
+                var pedido = WebUtility.HtmlDecode(servico.Pedidos.Single().Value);
+                Assert.All(esperados, esperado => Assert.Contains(esperado, pedido));
+            }
+        }
+
+        /// <summary>O Thema cancela pela operação cancelarNfse, e o lote com "&amp;" na discriminação chega em XML bem formado.</summary>
+        [Fact]
+        public void O_Thema_cancela_em_cancelarNfse_e_manda_o_e_comercial_escapado()
+        {
+            var respostas = new Dictionary<string, Queue<string>> { ["recepcionarLoteRpsLimitado"] = new Queue<string>(new[] { "" }), ["cancelarNfse"] = new Queue<string>(new[] { "" }) };
+
+            using (var servico = new Servico("http://thema.teste/", "NFSEWS", 1, respostas))
+            {
+                var nfse = new NFSE(MunicipioNFSe.SistemaThema, CertificadoTeste.Certificado, Ambiente.Homologacao, new NFSEConfiguracao { EnderecoWsdl = "http://thema.teste/" });
+                var dados = NFSeSchemasTests.Nota();
+                dados.Servico.Discriminacao = "Peças & serviços";
+                nfse.Transmitir(dados);
+                nfse.Cancelar(new NFSECancelar { Prestador = dados.Prestador, Numero = "77" });
+
+                var corpos = servico.Pedidos.Select(p => XElement.Parse(p.Value).Elements().Last().Elements().Single()).ToList();
+                Assert.Equal(new[] { "recepcionarLoteRpsLimitado", "cancelarNfse" }, corpos.Select(c => c.Name.LocalName));
+                Assert.Equal("Peças & serviços", (string)XElement.Parse(corpos[0].Value).Descendants().Single(e => e.Name.LocalName == "Discriminacao"));
+            }
+        }
+
+        /// <summary>A recusa com duas mensagens de um mesmo código volta com as duas.</summary>
+        [Theory]
+        [InlineData("NotaSimpliss2_03", RecusaRepetida)]
+        [InlineData("NotaNfseSinsoft", RecusaRepetida)]
+        [InlineData("NotaProninV3", "<RecepcionarLoteRpsResult>" + RecusaRepetida + "</RecepcionarLoteRpsResult>")]
+        [InlineData("NotaThema", RecusaRepetida)]
+        [InlineData("NotaFiorilli", RecusaRepetida)]
+        [InlineData("NotaFiorilliItaituba", RecusaRepetida)]
+        [InlineData("NotaPronin", RecusaRepetida)]
+        [InlineData("NotaProninV2", RecusaRepetida)]
+        [InlineData("NotaJossense", RecusaRepetida)]
+        [InlineData("NfseImperatriz", "<retorno><codigoStatus>101</codigoStatus><erro><codigo>E10</codigo><descricao>RPS já informado</descricao></erro>" +
+            "<erro><codigo>E10</codigo><descricao>Lote já informado</descricao></erro></retorno>")]
+        public void A_recusa_com_duas_mensagens_de_um_codigo_volta_com_as_duas(string provedor, string resposta)
+        {
+            var mensagem = Assert.Contains("E10", (Dictionary<string, string>)Chamar(Provedor(provedor), "GetMensagensRetorno", resposta));
+
+            Assert.Contains("RPS já informado", mensagem);
+            Assert.Contains("Lote já informado", mensagem);
+        }
+
+        private const string RecusaRepetida = "<EnviarLoteRpsResposta><ListaMensagemRetorno><MensagemRetorno><Codigo>E10</Codigo><Mensagem>RPS já informado</Mensagem><Correcao>Consulte o lote</Correcao></MensagemRetorno>" +
+            "<MensagemRetorno><Codigo>E10</Codigo><Mensagem>Lote já informado</Mensagem><Correcao>Consulte o lote</Correcao></MensagemRetorno></ListaMensagemRetorno></EnviarLoteRpsResposta>";
+
+        /// <summary>A situação do lote da Carioca que volta só com mensagens encerra a espera, e o envio segue à consulta do lote.</summary>
+        [Fact]
+        public void A_situacao_do_lote_so_com_mensagens_encerra_a_espera_da_Carioca()
+        {
+            const string ns = "http://www.abrasf.org.br/ABRASF/arquivos/nfse.xsd";
+            var lote = "<ConsultarLoteRpsResposta xmlns=\"" + ns + "\"><ListaNfse /></ConsultarLoteRpsResposta>";
+            var respostas = new Dictionary<string, Queue<string>> { ["ConsultarLoteRps"] = new Queue<string>(new[] { lote }),
+                ["ConsultarSituacaoLoteRps"] = new Queue<string>(new[] { "<ConsultarSituacaoLoteRpsResposta xmlns=\"" + ns + "\">" + Recusa + "</ConsultarSituacaoLoteRpsResposta>" }) };
+
+            using (new Servico("https://homologacao.notacarioca.rio.gov.br/", "Nfse", 1, respostas))
+                Assert.Equal(lote, Chamar(Provedor("NotaNotaCarioca"), "GetReturnTrasmitir", "<EnviarLoteRpsResposta xmlns=\"" + ns + "\"><Protocolo>PROT-77</Protocolo></EnviarLoteRpsResposta>"));
+        }
+
+        /// <summary>O pedido do ArrecadaMais que não se monta (tomador sem endereço) não vai ao serviço: o envio termina em exceção.</summary>
+        [Fact]
+        public void O_pedido_do_ArrecadaMais_que_nao_se_monta_nao_vai_ao_servico()
+        {
+            using (var servico = new Servico("https://www.arrecadamaiss.com.br/", null, 0, new Dictionary<string, Queue<string>> { ["EnvNfe"] = new Queue<string>(new[] { "<okk>OK</okk>" }) }))
+            {
+                var dados = NFSeSchemasTests.Nota();
+                dados.Tomador.Endereco = null;
+
+                Assert.ThrowsAny<Exception>(() => new NFSE(MunicipioNFSe.SistemaArrecadaMais, CertificadoTeste.Certificado, Ambiente.Homologacao,
+                    new NFSEConfiguracao { EnderecoWsdl = "https://www.arrecadamaiss.com.br/" }).Transmitir(dados));
+                Assert.Empty(servico.Pedidos);
             }
         }
     }
