@@ -1021,5 +1021,18 @@ namespace MivorioPequenasEmpresasDocumento.Tests
                 Assert.Empty(servico.Pedidos);
             }
         }
+
+        /// <summary>O cancelamento do Smarapd, sem envio antes, leva no cabeçalho o município do prestador.</summary>
+        [Fact]
+        public void O_cancelamento_do_Smarapd_leva_o_municipio_do_prestador()
+        {
+            using (var servico = new Servico("http://smarapd.teste/", null, 0, new Dictionary<string, Queue<string>> { ["CancelarNfse"] = new Queue<string>(new[] { "" }) }))
+            {
+                new NFSE(MunicipioNFSe.SistemaSmarapd, CertificadoTeste.Certificado, Ambiente.Homologacao, new NFSEConfiguracao { EnderecoWsdl = "http://smarapd.teste" })
+                    .Cancelar(new NFSECancelar { Prestador = NFSeSchemasTests.Nota().Prestador, Numero = "77", Usuario = "usuario", Senha = "senha" });
+
+                Assert.Contains("<codigoMunicipio>4304507</codigoMunicipio>", WebUtility.HtmlDecode(servico.Pedidos.Single().Value));
+            }
+        }
     }
 }
