@@ -1034,5 +1034,44 @@ namespace MivorioPequenasEmpresasDocumento.Tests
                 Assert.Contains("<codigoMunicipio>4304507</codigoMunicipio>", WebUtility.HtmlDecode(servico.Pedidos.Single().Value));
             }
         }
+
+        /// <summary>Duas mensagens da recusa com o mesmo código voltam as duas ao chamador, sob esse código.</summary>
+        [Theory]
+        [InlineData("NotaDbSeller", "ConsultarLoteRpsResposta", "urn:DBSeller", "ListaMensagemRetorno")]
+        [InlineData("NotaDigifred", "ConsultarLoteRpsResposta", "", "ListaMensagemRetornoLote")]
+        [InlineData("NotaFeiraDeSantana", "EnviarLoteRpsResposta", "", "ListaMensagemRetorno")]
+        [InlineData("NotaFeiraDeSantana", "ConsultarLoteRpsResposta", "", "ListaMensagemRetorno")]
+        [InlineData("NotaGinfes", "EnviarLoteRpsResposta", "", "ListaMensagemRetorno")]
+        public void As_mensagens_com_o_mesmo_codigo_voltam_todas(string provedor, string raiz, string ns, string lista)
+        {
+            Func<string, string> mensagem = texto => "<MensagemRetorno><IdentificacaoRps><Numero>77</Numero></IdentificacaoRps><Codigo>E10</Codigo><Mensagem>" + texto +
+                "</Mensagem><Correcao>Informe outro número</Correcao></MensagemRetorno>";
+            var resposta = "<" + raiz + " xmlns=\"" + ns + "\"><" + lista + ">" + mensagem("RPS 77 já informado") + mensagem("RPS 78 já informado") + "</" + lista + "></" + raiz + ">";
+
+            var texto = Assert.Contains("E10", ((NFSERetorno)Chamar(Provedor(provedor), "GetNFSERetorno", resposta)).Mensagens);
+
+            Assert.Contains("RPS 77 já informado", texto);
+            Assert.Contains("RPS 78 já informado", texto);
+        }
+
+        /// <summary>
+        /// A consulta do lote recusado pelo protocolo volta com as mensagens do serviço (o BhIss lê o protocolo
+        /// só da resposta do envio; o DbSeller lê as mensagens também com o protocolo dado).
+        /// </summary>
+        [Theory]
+        [InlineData("NotaDbSeller", "urn:DBSeller")]
+        [InlineData("NotaBhIss", "")]
+        public void A_consulta_do_lote_recusado_volta_com_as_mensagens(string provedor, string ns)
+        {
+            var resposta = "<ConsultarLoteRpsResposta xmlns=\"" + ns + "\"><ListaMensagemRetorno><MensagemRetorno><Codigo>E10</Codigo><Mensagem>RPS já informado</Mensagem>" +
+                "<Correcao>Informe outro número</Correcao></MensagemRetorno></ListaMensagemRetorno></ConsultarLoteRpsResposta>";
+            var nota = Provedor(provedor);
+            ((NFSETransmitir)typeof(NotaEletronicaServico).GetProperty("NFSETransmitir", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(nota)).Protocolo = "PROT-77";
+
+            var retorno = (NFSERetorno)Chamar(nota, "GetNFSERetorno", resposta);
+
+            Assert.StartsWith("RPS já informado", Assert.Contains("E10", retorno.Mensagens));
+            Assert.Equal("PROT-77", retorno.Protocolo);
+        }
     }
 }
