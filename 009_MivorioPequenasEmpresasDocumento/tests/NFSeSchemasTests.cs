@@ -324,5 +324,18 @@ namespace MivorioPequenasEmpresasDocumento.Tests
 
             Assert.Contains("QuantidadeRps", erro.Message);
         }
+
+        /// <summary>A assinatura do lote do FlyNota cobre o RPS já assinado, e as duas conferem no lote enviado.</summary>
+        [Fact]
+        public void As_duas_assinaturas_do_lote_do_FlyNota_conferem()
+        {
+            const BindingFlags protegido = BindingFlags.NonPublic | BindingFlags.Instance;
+            var provedor = Provedor("NotaFlyNota");
+            typeof(NotaEletronicaServico).GetProperty("NFSETransmitir", protegido).SetValue(provedor, Nota());
+
+            var parametros = (object[])typeof(NotaEletronicaServico).GetMethod("GetWebMethodParamsTransmitir", protegido).Invoke(provedor, null);
+
+            Assert.Equal(2, CertificadoTeste.Conferir(XmlUtils.GetXmlDocument((string)parametros.Single())));
+        }
     }
 }
