@@ -270,5 +270,20 @@ namespace MivorioPequenasEmpresasDocumento.Tests
 
         private static string XDocumentChave(SefazCteApiServer servidor)
             => System.Xml.Linq.XDocument.Parse(servidor.Recebidos.First()).Descendants(System.Xml.Linq.XName.Get("infCte", Cte)).Single().Attribute("Id").Value.Substring(3);
+
+        [Fact]
+        public void O_CTe_retirado_pelo_recebedor_vai_com_o_indicador_retira_0()
+        {
+            using (var servidor = new SefazCteApiServer())
+            {
+                var conhecimento = Conhecimento();
+                conhecimento.Identificacao.Retira = true;
+
+                Cliente(servidor).TransmitirConhecimento(conhecimento);
+
+                var ide = System.Xml.Linq.XDocument.Parse(servidor.Recebidos.First()).Descendants(System.Xml.Linq.XName.Get("ide", Cte)).Single();
+                Assert.Equal("0", ide.Element(System.Xml.Linq.XName.Get("retira", Cte)).Value);
+            }
+        }
     }
 }

@@ -251,5 +251,23 @@ namespace MivorioPequenasEmpresasDocumento.Tests
                 Assert.Empty(servidor.Operacoes);
             }
         }
+
+        [Fact]
+        public void O_manifesto_do_emitente_sem_email_e_autorizado_e_o_encerramento_vai_so_com_a_data()
+        {
+            using (var servidor = new SefazMdfeApiServer())
+            {
+                var manifesto = Manifesto();
+                manifesto.Emitente.Email = null;
+                var autorizado = Cliente(servidor).Transmitir(manifesto);
+                Assert.Equal(new[] { "Autorizado o uso do MDF-e" }, autorizado.Mensagens);
+
+                var encerrar = new MDFEEventoEncerrar { Cnpj = Cnpj, Chave = Chave, Protocolo = autorizado.Xmls[1].SelectSingleNode("//*[local-name()='nProt']").InnerText,
+                    Encerramento = new DateTime(2024, 5, 11, 9, 0, 0), Uf = UnidadeFederativa.PR, MunicipioCodigo = "4106902" };
+                var retorno = Cliente(servidor).Encerrar(encerrar);
+
+                Assert.Equal("2024-05-11", retorno.Xmls[8].SelectSingleNode("//*[local-name()='evEncMDFe']/*[local-name()='dtEnc']").InnerText);
+            }
+        }
     }
 }
