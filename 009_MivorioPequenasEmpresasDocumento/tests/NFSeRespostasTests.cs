@@ -1042,6 +1042,11 @@ namespace MivorioPequenasEmpresasDocumento.Tests
         [InlineData("NotaFeiraDeSantana", "EnviarLoteRpsResposta", "", "ListaMensagemRetorno")]
         [InlineData("NotaFeiraDeSantana", "ConsultarLoteRpsResposta", "", "ListaMensagemRetorno")]
         [InlineData("NotaGinfes", "EnviarLoteRpsResposta", "", "ListaMensagemRetorno")]
+        [InlineData("NotaBhIss", "ConsultarLoteRpsResposta", "", "ListaMensagemRetorno")]
+        [InlineData("NotaCoplan", "EnviarLoteRpsSincronoResposta", "", "ListaMensagemRetorno")]
+        [InlineData("NotaDueto", "EnviarLoteRpsResposta", "", "ListaMensagemRetorno")]
+        [InlineData("NotaFlyNota", "EnviarLoteRpsResposta", "", "ListaMensagemRetorno")]
+        [InlineData("NotaGaspar", "EnviarLoteRpsResposta", "", "ListaMensagemRetorno")]
         public void As_mensagens_com_o_mesmo_codigo_voltam_todas(string provedor, string raiz, string ns, string lista)
         {
             Func<string, string> mensagem = texto => "<MensagemRetorno><IdentificacaoRps><Numero>77</Numero></IdentificacaoRps><Codigo>E10</Codigo><Mensagem>" + texto +
