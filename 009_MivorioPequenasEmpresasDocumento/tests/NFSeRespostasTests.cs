@@ -1078,5 +1078,101 @@ namespace MivorioPequenasEmpresasDocumento.Tests
             Assert.StartsWith("RPS já informado", Assert.Contains("E10", retorno.Mensagens));
             Assert.Equal("PROT-77", retorno.Protocolo);
         }
+
+        /// <summary>
+        /// A recusa com várias mensagens volta com todas: as de códigos diferentes (Porto Velho), as do mesmo
+        /// código juntas sob ele (Recife, Juazeiro do Norte), e a recusa do envio do lote de São Leopoldo.
+        /// </summary>
+        [Theory]
+        [InlineData("NotaPortoVelho", "GetMensagensRetorno", "ConsultarLoteRpsResposta", false)]
+        [InlineData("NotaRecife", "GetMensagensRetorno", "ConsultarLoteRpsResposta", true)]
+        [InlineData("NotaJuazeiroNorte", "GetMensagensRetorno", "ConsultarLoteRpsResposta", true)]
+        [InlineData("NotaSaoLeopoldo", "GetReturnTrasmitir", "EnviarLoteRpsResposta", false)]
+        public void A_recusa_com_varias_mensagens_volta_com_todas(string provedor, string metodo, string raiz, bool mesmoCodigo)
+        {
+            var lista = mesmoCodigo ? Recusa.Replace("E79", "E10") : Recusa;
+
+            var mensagens = (Dictionary<string, string>)Chamar(Provedor(provedor), metodo, "<" + raiz + ">" + lista + "</" + raiz + ">");
+
+            Assert.Equal(mesmoCodigo ? new[] { "E10" } : new[] { "E79", "E10" }, mensagens.Keys);
+            Assert.Contains("Nota já cancelada", string.Concat(mensagens.Values));
+            Assert.Contains("RPS já informado", string.Concat(mensagens.Values));
+        }
+
+        /// <summary>O IPM dá como mensagem a resposta que não lê (o código sem hífen): a recusa não passa por nota aceita.</summary>
+        [Theory]
+        [InlineData("NotaIPM")]
+        [InlineData("NotaIPMWs")]
+        public void A_resposta_do_IPM_que_nao_se_le_volta_nas_mensagens(string provedor)
+        {
+            var resposta = "<retorno><mensagem><codigo>00002 Acesso negado</codigo></mensagem></retorno>";
+
+            Assert.Contains(resposta, ((NFSERetorno)Chamar(Provedor(provedor), "GetNFSERetorno", resposta)).Mensagens.Values);
+        }
+
+        /// <summary>A consulta do lote processado com erro volta com as mensagens (Salvador, e Abase, cuja situação 3 não traz a nota).</summary>
+        [Theory]
+        [InlineData(MunicipioNFSe.SalvadorBA, "https://notahml.salvador.ba.gov.br/", "ConsultarLoteRPS")]
+        [InlineData(MunicipioNFSe.SistemaAbase, "http://testenfse.abase.com.br/", "ConsultaLoteRps")]
+        public void A_consulta_do_lote_processado_com_erro_volta_com_as_mensagens(MunicipioNFSe municipio, string endereco, string operacao)
+        {
+            var respostas = new Dictionary<string, Queue<string>> { [operacao] = new Queue<string>(new[] { "<ConsultarLoteRpsResposta><Situacao>3</Situacao>" + Recusa + "</ConsultarLoteRpsResposta>" }) };
+
+            using (new Servico(endereco, null, 0, respostas))
+            {
+                var nfse = new NFSE(municipio, CertificadoTeste.Certificado, Ambiente.Homologacao, new NFSEConfiguracao { EnderecoWsdl = endereco });
+
+                var retorno = nfse.Consultar(new NFSEConsultar { Prestador = NFSeSchemasTests.Nota().Prestador, Protocolo = "PROT-5301" });
+
+                Assert.Equal(new[] { "E79", "E10" }, retorno.Mensagens.Keys);
+            }
+        }
+
+        /// <summary>
+        /// O pedido vai bem formado, também com "&amp;" na discriminação: o cabeçalho de Erechim fecha, e o
+        /// RPS de Canoas, que vai em texto (Nfsedadosmsg), se lê de novo como XML.
+        /// </summary>
+        [Theory]
+        [InlineData("NotaErechim")]
+        [InlineData("NotaNfseCanoas")]
+        public void O_pedido_vai_bem_formado(string provedor)
+        {
+            var nota = NFSeSchemasTests.Provedor(provedor);
+            var dados = NFSeSchemasTests.Nota();
+            dados.Servico.Discriminacao = "Pecas & servicos";
+            typeof(NotaEletronicaServico).GetProperty("NFSETransmitir", BindingFlags.NonPublic | BindingFlags.Instance).SetValue(nota, dados);
+
+            var parametros = (object[])typeof(NotaEletronicaServico).GetMethod("GetWebMethodParamsTransmitir", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(nota, null);
+
+            var documentos = parametros.Select(p => XElement.Parse((string)p)).ToList();
+            documentos.AddRange(documentos.SelectMany(d => d.Descendants()).Where(e => !e.HasElements && e.Value.StartsWith("<")).Select(e => XElement.Parse(e.Value)).ToList());
+            Assert.Contains(documentos.SelectMany(d => d.Descendants()), e => e.Value == "Pecas & servicos");
+        }
+
+        /// <summary>Santana manda no tomador o CPF do tomador, e cancela a nota numa instância nova, sem envio antes.</summary>
+        [Fact]
+        public void Santana_manda_o_tomador_e_cancela_sem_envio_antes()
+        {
+            var nota = NFSeSchemasTests.Provedor("NotaSantana");
+            var cancelamento = (object[])Chamar(nota, "GetWebMethodParamsCancelar", new NFSECancelar { Prestador = NFSeSchemasTests.Nota().Prestador, Numero = "77" });
+            typeof(NotaEletronicaServico).GetProperty("NFSETransmitir", BindingFlags.NonPublic | BindingFlags.Instance).SetValue(nota, NFSeSchemasTests.Nota());
+            var lote = XElement.Parse((string)((object[])typeof(NotaEletronicaServico).GetMethod("GetWebMethodParamsTransmitir", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(nota, null))[1]);
+
+            Assert.Equal("12345678909", lote.Descendants().Single(e => e.Name.LocalName == "IdentificacaoTomador").Descendants().Single(e => !e.HasElements && e.Parent.Name.LocalName == "CpfCnpj").Value);
+            Assert.Contains("11222333000181", (string)cancelamento[1]);
+        }
+
+        /// <summary>O IssOnline sem condição de pagamento manda a data de emissão como vencimento.</summary>
+        [Fact]
+        public void O_IssOnline_sem_condicao_de_pagamento_vence_na_emissao()
+        {
+            using (var servico = new Servico("http://issonline.teste/", "Nfse", 4, new Dictionary<string, Queue<string>> { ["Execute"] = new Queue<string>(new[] { "" }) }))
+            {
+                new NFSE(MunicipioNFSe.SistemaIssOnline, CertificadoTeste.Certificado, Ambiente.Homologacao, new NFSEConfiguracao { EnderecoWsdl = "http://issonline.teste/" }).Transmitir(NFSeSchemasTests.Nota());
+
+                var nfse = XElement.Parse((string)XElement.Parse(servico.Pedidos.Single().Value).Descendants().Single(e => e.Name.LocalName == "p3"));
+                Assert.Equal(new DateTime(2024, 3, 15).ToString("dd/MM/yyyy"), (string)nfse.Element("NOTAS").Element("NOTA").Element("DATAVENCIMENTO"));
+            }
+        }
     }
 }
