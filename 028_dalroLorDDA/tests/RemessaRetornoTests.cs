@@ -199,6 +199,101 @@ namespace dalroLorDDA.Tests
         }
 
         [Fact]
+        public void Caixa_LotesAJN_CadaLoteComNumeroTrailerETotaisProprios()
+        {
+            var cabecalho = Cabecalho();
+            var loteA = new clsLoteA { headerLote = CabecalhoLote(cabecalho, 3) };
+            loteA.Transacoes.Add(Transferencia("MARIA SOUZA", "501", 1500.75));
+            var loteJ = new clsLoteJ { headerLote = CabecalhoLote(cabecalho, 31) };
+            loteJ.Transacoes.Add(Boleto("34191790010104351004791020150008291070026000", null, "601", 260.00));
+            var loteN = new LoteN { HeaderLote = CabecalhoLote(cabecalho, 11) };
+
+            var arquivo = new clsRemessa().GerarRemessa("104", cabecalho, loteA, loteJ, new LoteO(), loteN, new clsTrailerDoArquivo());
+            var linhas = Linhas(arquivo);
+
+            Assert.DoesNotContain(Environment.NewLine + Environment.NewLine, arquivo);
+            Assert.Equal(new[] { "0", "1", "3", "3", "5", "1", "3", "3", "5", "1", "5", "9" }, linhas.Select(l => l.Substring(7, 1)));
+            Assert.All(linhas.Skip(5).Take(4), l => Assert.Equal("1040002", l.Substring(0, 7)));
+            Assert.All(linhas.Skip(9).Take(2), l => Assert.Equal("1040003", l.Substring(0, 7)));
+            Assert.Equal("000004", Campo(linhas[8], 17, 22));
+            Assert.Equal("000000000000026000", Campo(linhas[8], 23, 40));
+            Assert.Equal("000003", Campo(linhas[11], 17, 22));
+            Assert.Equal("000012", Campo(linhas[11], 23, 28));
+        }
+
+        [Fact]
+        public void Itau_LotesJEO_NoMesmoArquivoComContaDeLotes()
+        {
+            var cabecalho = Cabecalho();
+            var loteJ = new clsLoteJ { headerLote = CabecalhoLote(cabecalho, 31) };
+            loteJ.Transacoes.Add(Boleto("34191790010104351004791020150008291070026000", null, "601", 260.00));
+            // A utility bill carries no due date.
+            var loteO = new LoteO { HeaderLote = CabecalhoLote(cabecalho, 13) };
+            var conta = new ListaO();
+            conta.Transacao.CodigoBarras = "83640000001234500481003612345678901234567890";
+            conta.Transacao.NomeConcessionaria = "AGUA E ESGOTO";
+            conta.Transacao.SeuNumero = "701";
+            conta.Transacao.NumeroNotaFiscal = "";
+            conta.Transacao.DatadePagamento = new DateTime(2024, 4, 15).ToString();
+            conta.Transacao.ValorTitulo = 123.45;
+            conta.Transacao.ValorPago = 123.45;
+            loteO.Transacoes.Add(conta);
+
+            var linhas = Linhas(new clsRemessa().GerarRemessa("341", cabecalho, new clsLoteA(), loteJ, loteO, new LoteN(), new clsTrailerDoArquivo()));
+
+            Assert.All(linhas, linha => Assert.Equal(240, linha.Length));
+            Assert.Equal(new[] { "0", "1", "3", "3", "5", "1", "3", "5", "9" }, linhas.Select(l => l.Substring(7, 1)));
+            Assert.Equal("3410002300001O", linhas[6].Substring(0, 14));
+            Assert.Equal("15042024", Campo(linhas[6], 136, 143));
+            Assert.Equal("000003", Campo(linhas[7], 17, 22));
+            Assert.Equal("000000000000012345", Campo(linhas[7], 23, 40));
+            Assert.Equal("000002", Campo(linhas[8], 17, 22));
+            Assert.Equal("000009", Campo(linhas[8], 23, 28));
+        }
+
+        [Fact]
+        public void HSBC_LotesAEJ_LinhasDe240TotaisPorLoteEContaDeLotes()
+        {
+            var cabecalho = Cabecalho();
+            var loteA = new clsLoteA { headerLote = CabecalhoLote(cabecalho, 3) };
+            var transferencia = Transferencia("MARIA SOUZA", "501", 1500.75);
+            transferencia.Transacao.ContaFavorecido.NrBanco = "399";
+            loteA.Transacoes.Add(transferencia);
+            var loteJ = new clsLoteJ { headerLote = CabecalhoLote(cabecalho, 31) };
+            var boleto = Boleto("34191790010104351004791020150008291070026000", null, "601", 260.00);
+            boleto.Transacao.Desconto = 10.00;
+            boleto.Transacao.ValorPagamento = 250.00;
+            loteJ.Transacoes.Add(boleto);
+
+            var linhas = Linhas(new clsRemessa().GerarRemessa("399", cabecalho, loteA, loteJ, new LoteO(), new LoteN(), new clsTrailerDoArquivo()));
+
+            Assert.All(linhas, linha => Assert.Equal(240, linha.Length));
+            Assert.Equal(new[] { "0", "1", "3", "5", "1", "3", "3", "5", "9" }, linhas.Select(l => l.Substring(7, 1)));
+            Assert.Equal("10042024", Campo(linhas[2], 93, 100));
+            Assert.Equal("0000000150075", Campo(linhas[2], 121, 133));
+            Assert.Equal("000000000000150075", Campo(linhas[3], 23, 40));
+            Assert.Equal("000000000000025000", Campo(linhas[7], 23, 40));
+            Assert.Equal("000002", Campo(linhas[8], 17, 22));
+        }
+
+        [Fact]
+        public void Bradesco_BoletoComDesconto_TrailerSomaOValorPago()
+        {
+            var cabecalho = Cabecalho();
+            var loteJ = new clsLoteJ { headerLote = CabecalhoLote(cabecalho, 31) };
+            var boleto = Boleto("34191790010104351004791020150008291070026000", null, "601", 260.00);
+            boleto.Transacao.Desconto = 10.00;
+            boleto.Transacao.ValorPagamento = 250.00;
+            loteJ.Transacoes.Add(boleto);
+
+            var linhas = Linhas(new clsRemessa().GerarRemessa("237", cabecalho, new clsLoteA(), loteJ, new LoteO(), new LoteN(), new clsTrailerDoArquivo()));
+
+            Assert.All(linhas, linha => Assert.Equal(500, linha.Length));
+            Assert.Equal("9", linhas[2].Substring(0, 1));
+            Assert.Equal("00000000000025000", Campo(linhas[2], 7, 23));
+        }
+
+        [Fact]
         public void Retorno_BancoDoBrasil_LeOsSegmentosAComOcorrencia()
         {
             // The bank answers with the remittance's lines, the real payment and an occurrence code.
@@ -261,6 +356,25 @@ namespace dalroLorDDA.Tests
             Assert.Equal(100.50, a.Credito.ValorRealPagamento);
             Assert.Equal("NOSSONUMERO000000001", a.Credito.NossoNumero);
             Assert.Equal("FORNECEDOR DE PORTO ALEGRE".PadRight(30), a.Favorecido.Nome);
+        }
+
+        [Fact]
+        public void Retorno_Banrisul_PagamentoPendenteComDataEValorZerados()
+        {
+            var detalhe = new string(' ', 240);
+            foreach (var (posicao, valor) in new[] { (0, "0410001300001A000"), (17, "041"), (43, "FORNECEDOR PENDENTE"),
+                (73, "000000000004322"), (93, "05042024"), (101, "BRL"), (119, "000000000010050"),
+                (154, "00000000"), (162, "000000000000000"), (230, "00        ") })
+                detalhe = Trocar(detalhe, posicao, valor);
+            var arquivo = string.Join("\r\n", "04100000".PadRight(240, ' '), detalhe, "04199999".PadRight(240, ' ')) + "\r\n";
+
+            var retorno = new clsRetorno();
+            retorno.loadRetorno(arquivo, null);
+
+            var a = Assert.Single(retorno.lstSegmentoA);
+            Assert.Equal(100.50, a.Credito.ValorPagamento);
+            Assert.Equal(0, a.Credito.ValorRealPagamento);
+            Assert.Equal("", a.Credito.DataRealPagamento);
         }
     }
 }
