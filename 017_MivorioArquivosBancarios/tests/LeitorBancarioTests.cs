@@ -109,6 +109,7 @@ namespace MivorioArquivosBancarios.Tests
             var r = Assert.Single(new LeitorBancario<RegistroDetalheInterCnab400>(arquivo).LerInformacoes());
 
             Assert.Equal("1", r.IdentificacaoRegistro);
+            Assert.Equal("02", r.TipoInscricaoEmpresa);
             Assert.Equal(112, r.Carteira);
             Assert.Equal(6, r.IdentificacaoOcorrencia);
             Assert.Equal(new DateTime(2024, 3, 5), r.DataOcorrenciaBanco);
@@ -172,7 +173,7 @@ namespace MivorioArquivosBancarios.Tests
         private static string ArquivoUnicred240() => Arquivo(
             Linha(240, (0, "13600000")),
             Linha(240, (0, "13600011T01")),
-            Linha(240, (0, "1360001300001T 06"), (23, "00000012345678"), (38, "000000000000004567"),
+            Linha(240, (0, "1360001300001T 06"), (23, "00000012345678"), (38, "000000000000004567"), (56, "8"),
                 (58, "DOC-0001-003   "), (73, "05042024"), (81, "000000000010050"), (96, "136"), (99, "01234"),
                 (104, "5"), (198, "000000000000250")),
             Linha(240, (0, "1360001300002U 06"), (17, "000000000000250"), (32, "000000000000100"),
@@ -192,6 +193,7 @@ namespace MivorioArquivosBancarios.Tests
             Assert.Equal("T", t.CodigoSegemento);
             Assert.Equal(6, t.CodigoMovimento);
             Assert.Equal(4567L, t.NossoNumero);
+            Assert.Equal(8, t.DigitoVerificadorNossoNumero);
             Assert.Equal(new DateTime(2024, 4, 5), t.DataVencimento);
             Assert.Equal(100.50m, t.ValorNominalTitulo);
             Assert.Equal(136, t.NumeroBanco);
