@@ -3,7 +3,7 @@ Imports dalroLor
 
 ''' <summary>
 ''' The main menu's export leaves open their screens through jalneMex.Conexao (Get_Exportacao_Arquivos), which finds
-''' the screen named in the library or in this program, beside the main window's type (issue 41).
+''' the screen named in the library or in this program, beside the main window's type.
 ''' </summary>
 Public Class Exportacao_Tests
 

@@ -5,7 +5,7 @@ Imports dalroLor
 Imports dalroLor.Imposto.Interface
 
 ''' <summary>
-''' The tax chain of an order item (issue 29): Impostos (026's own IPedido) wires ISSDaFilial, ISSDoCadastro
+''' The tax chain of an order item: Impostos (026's own IPedido) wires ISSDaFilial, ISSDoCadastro
 ''' and ISSDaCidade and asks the first for the item's ISS rate; CSLL, INSS and IRRF (and the ISS base link)
 ''' give no rate. The ISS links read their rates with Busca_Campo_Tabela from the test database.
 ''' Their error paths (an order without a code, a link with no rate and no next link) end in Trata_Erros,

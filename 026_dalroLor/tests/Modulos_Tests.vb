@@ -2,7 +2,7 @@ Imports System.Text.RegularExpressions
 Imports dalroLor
 
 ''' <summary>
-''' The module helpers the screens rest on (issue 33): Busca_Campo_Tabela, the transaction helpers and the
+''' The module helpers the screens rest on: Busca_Campo_Tabela, the transaction helpers and the
 ''' permission rules CentraMDIFilho runs before it opens a screen (Get_Permissao_Usuario, Verifica_Modulo), on the
 ''' program's connection to a schema of this test. The program writes SQL Server's dialect; the test connection
 ''' drops the NOLOCK hint, takes dbo for the test's schema and @@IDENTITY for the session's last sequence value.

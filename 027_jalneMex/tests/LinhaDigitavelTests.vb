@@ -4,7 +4,7 @@ Imports jalneMex
 
 ''' <summary>
 ''' The digitable line keeps its dots under the users' culture (pt-BR, where a bare "." of a mask is the
-''' decimal comma); the lines were worked out by hand from the FEBRABAN rules (issue 43).
+''' decimal comma); the lines were worked out by hand from the FEBRABAN rules.
 ''' </summary>
 Public Class LinhaDigitavelTests
 
