@@ -71,16 +71,18 @@ namespace MivorioPequenasEmpresasDocumento.Tests
         /// <summary>
         /// Monta o pedido de envio como o provedor o monta antes de chamar o serviço (a validação
         /// contra os schemas corre aí). Os provedores que não chamam serviço algum não dão parâmetros
-        /// e montam o XML no próprio Transmitir.
+        /// e montam o XML no próprio Transmitir. Devolve os parâmetros do serviço.
         /// </summary>
-        private static void MontarEnvio(NotaEletronicaServico provedor, NFSETransmitir dados)
+        private static object[] MontarEnvio(NotaEletronicaServico provedor, NFSETransmitir dados)
         {
             const BindingFlags protegido = BindingFlags.NonPublic | BindingFlags.Instance;
             typeof(NotaEletronicaServico).GetProperty("NFSETransmitir", protegido).SetValue(provedor, dados);
             try
             {
-                if (typeof(NotaEletronicaServico).GetMethod("GetWebMethodParamsTransmitir", protegido).Invoke(provedor, null) == null)
+                var parametros = (object[])typeof(NotaEletronicaServico).GetMethod("GetWebMethodParamsTransmitir", protegido).Invoke(provedor, null);
+                if (parametros == null)
                     provedor.Transmitir(dados);
+                return parametros;
             }
             catch (TargetInvocationException e)
             {
@@ -157,11 +159,7 @@ namespace MivorioPequenasEmpresasDocumento.Tests
         [Fact]
         public void O_lote_de_Porto_Velho_vale_no_schema_do_Prodata()
         {
-            const BindingFlags protegido = BindingFlags.NonPublic | BindingFlags.Instance;
-            var provedor = Provedor("NotaPortoVelho");
-            typeof(NotaEletronicaServico).GetProperty("NFSETransmitir", protegido).SetValue(provedor, Nota());
-
-            var parametros = (object[])typeof(NotaEletronicaServico).GetMethod("GetWebMethodParamsTransmitir", protegido).Invoke(provedor, null);
+            var parametros = MontarEnvio(Provedor("NotaPortoVelho"), Nota());
 
             var lote = XmlUtils.GetXmlDocument((string)parametros[1]);
             Assert.Equal(XmlSchemaValidity.Valid, Validade(lote, "Prodata_nfse", "Prodata_xmldsig_core_schema20020212"));
@@ -329,11 +327,7 @@ namespace MivorioPequenasEmpresasDocumento.Tests
         [Fact]
         public void As_duas_assinaturas_do_lote_do_FlyNota_conferem()
         {
-            const BindingFlags protegido = BindingFlags.NonPublic | BindingFlags.Instance;
-            var provedor = Provedor("NotaFlyNota");
-            typeof(NotaEletronicaServico).GetProperty("NFSETransmitir", protegido).SetValue(provedor, Nota());
-
-            var parametros = (object[])typeof(NotaEletronicaServico).GetMethod("GetWebMethodParamsTransmitir", protegido).Invoke(provedor, null);
+            var parametros = MontarEnvio(Provedor("NotaFlyNota"), Nota());
 
             Assert.Equal(2, CertificadoTeste.Conferir(XmlUtils.GetXmlDocument((string)parametros.Single())));
         }
