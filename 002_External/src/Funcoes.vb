@@ -350,6 +350,8 @@ Public Module Funcoes
             ds = Nothing
             Return CD_Identy
         Catch ex As Exception
+            ' Handed on to the caller, which reports it; returning 0 would give it a wrong key.
+            Throw
         End Try
     End Function
 
