@@ -201,39 +201,42 @@ Partial Public Module Procedures
 
                         Sql = String.Empty
 
-                        Do Until .EOF
+                        Try
+                            Do Until .EOF
 
-                            st_Status.Text = "Aguarde... Gravando Permissão Usuário/Filial."
-                            Application.DoEvents()
+                                st_Status.Text = "Aguarde... Gravando Permissão Usuário/Filial."
+                                Application.DoEvents()
 
-                            If IsNumeric(Cod_Grupo_Usuario) Then
-                                CnBanco.Execute("INSERT INTO DBO.TBL_USUARIOS_GRUPO_PERMISSOES_FILIAIS " & _
-                                                "(CD_GRUPO, " & _
-                                                "CD_FORMULARIO, " & _
-                                                "CD_EMPRESA,  " & _
-                                                "CD_FILIAL) " & _
-                                                "VALUES (" & Cod_Grupo_Usuario & ", " & _
-                                                Cod_Form & ", " & _
-                                                .Fields("CD_EMPRESA").Value & ", " & _
-                                                .Fields("CD_FILIAL").Value & ")")
-                            Else
-                                CnBanco.Execute("INSERT INTO DBO.TBL_USUARIOS_PERMISSOES_FILIAIS " & _
-                                                "(CD_CODUSUARIO, " & _
-                                                "CD_FORMULARIO, " & _
-                                                "CD_EMPRESA,  " & _
-                                                "CD_FILIAL) " & _
-                                                "VALUES (" & Codigo_Usuario & ", " & _
-                                                Cod_Form & ", " & _
-                                                .Fields("CD_EMPRESA").Value & ", " & _
-                                                .Fields("CD_FILIAL").Value & ")")
-                            End If
+                                If IsNumeric(Cod_Grupo_Usuario) Then
+                                    CnBanco.Execute("INSERT INTO DBO.TBL_USUARIOS_GRUPO_PERMISSOES_FILIAIS " & _
+                                                    "(CD_GRUPO, " & _
+                                                    "CD_FORMULARIO, " & _
+                                                    "CD_EMPRESA,  " & _
+                                                    "CD_FILIAL) " & _
+                                                    "VALUES (" & Cod_Grupo_Usuario & ", " & _
+                                                    Cod_Form & ", " & _
+                                                    .Fields("CD_EMPRESA").Value & ", " & _
+                                                    .Fields("CD_FILIAL").Value & ")")
+                                Else
+                                    CnBanco.Execute("INSERT INTO DBO.TBL_USUARIOS_PERMISSOES_FILIAIS " & _
+                                                    "(CD_CODUSUARIO, " & _
+                                                    "CD_FORMULARIO, " & _
+                                                    "CD_EMPRESA,  " & _
+                                                    "CD_FILIAL) " & _
+                                                    "VALUES (" & Codigo_Usuario & ", " & _
+                                                    Cod_Form & ", " & _
+                                                    .Fields("CD_EMPRESA").Value & ", " & _
+                                                    .Fields("CD_FILIAL").Value & ")")
+                                End If
 
-                            ' Without MoveNext the loop never reaches EOF.
-                            .MoveNext()
+                                ' Without MoveNext the loop never reaches EOF.
+                                .MoveNext()
 
-                        Loop
+                            Loop
 
-                        .Close()
+                        Finally
+                            .Close()
+                        End Try
 
                     End With
 
