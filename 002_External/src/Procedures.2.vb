@@ -9,6 +9,7 @@ Partial Public Module Procedures
 #Region "MENUS"
 
     Public Sub CentraMDIFilho(Form_Pai As Form, Form_Filho As Form, Optional Cod_Modulo As Long = 0)
+        Dim Rst_PermisForms As ADODB.Recordset = Nothing
         Try
 
             Set_Botao_Configura_Coluna_Grid(Form_Filho)
@@ -20,7 +21,7 @@ Partial Public Module Procedures
             ' A client-side cursor is used so that RecordCount returns the real row count. A
             ' server-side cursor can report -1, which would be read as neither "no rows" nor a
             ' loaded permission row.
-            Dim Rst_PermisForms As New ADODB.Recordset
+            Rst_PermisForms = New ADODB.Recordset
             With Rst_PermisForms
                 .ActiveConnection = CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
@@ -182,6 +183,8 @@ Partial Public Module Procedures
         Catch ex As Exception
             ' The method name is added so the log shows where the error happened.
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, "")
+        Finally
+            If Rst_PermisForms IsNot Nothing AndAlso Rst_PermisForms.State = ADODB.ObjectStateEnum.adStateOpen Then Rst_PermisForms.Close()
         End Try
     End Sub
 
@@ -451,8 +454,9 @@ Partial Public Module Procedures
 
             ' Release the memory no longer being used by the application.
             If (Environment.OSVersion.Platform = PlatformID.Win32NT) Then
-                Dim myProcess As Process = System.Diagnostics.Process.GetCurrentProcess()
-                SetProcessWorkingSetSize(myProcess.Handle, -1, -1)
+                Using myProcess As Process = System.Diagnostics.Process.GetCurrentProcess()
+                    SetProcessWorkingSetSize(myProcess.Handle, -1, -1)
+                End Using
             End If
 
             st_Status.Text = "Pronto."
@@ -483,12 +487,16 @@ Partial Public Module Procedures
             ' Release the memory no longer being used by the application.
             ' Windows NT/2000/XP
             If (Environment.OSVersion.Platform = PlatformID.Win32NT) Then
-                SetProcessWorkingSetSize(System.Diagnostics.Process.GetCurrentProcess().Handle, _
-                    -1, -1)
+                Using myProcess As Process = System.Diagnostics.Process.GetCurrentProcess()
+                    SetProcessWorkingSetSize(myProcess.Handle, _
+                        -1, -1)
+                End Using
                 Dim p As System.Diagnostics.Process
                 For Each p In System.Diagnostics.Process.GetProcessesByName("sqlservr")
-                    SetProcessWorkingSetSize(p.Handle, _
-                        -1, -1)
+                    Using p
+                        SetProcessWorkingSetSize(p.Handle, _
+                            -1, -1)
+                    End Using
                 Next
             End If
 
