@@ -50,11 +50,10 @@ Partial Public Module Procedures
                 If TypeName(Controle) = "RichTextBox" Then
                     Controle.Text = ""
                 End If
-                If TypeName(Controle) = "ComboBox" Then
+                If TypeName(Controle) = "ComboBox" AndAlso Controle.Items.Count > 0 Then
                     ' Setting SelectedIndex to 0 raises SelectedIndexChanged, so any handler
-                    ' on the list runs during the reset. On a list with no items the
-                    ' assignment throws. The Catch then takes over, every control after this
-                    ' one keeps its value, and the status bar keeps the waiting text.
+                    ' on the list runs during the reset. A list with no items is left as it
+                    ' is.
                     Controle.SelectedIndex = 0
                 End If
                 If TypeName(Controle) = "CheckBox" Then
@@ -83,7 +82,7 @@ Partial Public Module Procedures
                     ' Children of a TabControl are visited one level down. The TabPage branch
                     ' below goes one level further into each page.
                     For Each Ctrl In Controle.Controls
-                        If TypeName(Ctrl) = "ComboBox" Then
+                        If TypeName(Ctrl) = "ComboBox" AndAlso Ctrl.Items.Count > 0 Then
                             Ctrl.SelectedIndex = 0
                         End If
                         If TypeName(Ctrl) = "Label" And Left(Ctrl.Name, 3) = "lbl" Then
@@ -109,7 +108,7 @@ Partial Public Module Procedures
                         End If
                         If TypeName(Ctrl) = "GroupBox" Then
                             For Each Ctr In Ctrl.Controls
-                                If TypeName(Ctr) = "ComboBox" Then
+                                If TypeName(Ctr) = "ComboBox" AndAlso Ctr.Items.Count > 0 Then
                                     Ctr.SelectedIndex = 0
                                 End If
                                 If TypeName(Ctr) = "Label" And Left(Ctr.Name, 3) = "lbl" Then
@@ -138,7 +137,7 @@ Partial Public Module Procedures
                                 ' keep their content.
                                 If TypeName(Ctr) = "GroupBox" Then
                                     For Each Ctl In Ctr.Controls
-                                        If TypeName(Ctl) = "ComboBox" Then
+                                        If TypeName(Ctl) = "ComboBox" AndAlso Ctl.Items.Count > 0 Then
                                             Ctl.SelectedIndex = 0
                                         End If
                                     Next
@@ -148,7 +147,7 @@ Partial Public Module Procedures
                         'Limpa campos dos Tabs
                         If TypeName(Ctrl) = "TabPage" Then
                             For Each Ctr In Ctrl.Controls
-                                If TypeName(Ctr) = "ComboBox" Then
+                                If TypeName(Ctr) = "ComboBox" AndAlso Ctr.Items.Count > 0 Then
                                     Ctr.SelectedIndex = 0
                                 End If
                                 If TypeName(Ctr) = "Label" And Left(Ctr.Name, 3) = "lbl" Then
@@ -176,7 +175,7 @@ Partial Public Module Procedures
                                 ' box on a tab page. Other controls in it keep their content.
                                 If TypeName(Ctr) = "GroupBox" Then
                                     For Each Ctl In Ctr.Controls
-                                        If TypeName(Ctl) = "ComboBox" Then
+                                        If TypeName(Ctl) = "ComboBox" AndAlso Ctl.Items.Count > 0 Then
                                             Ctl.SelectedIndex = 0
                                         End If
                                     Next
@@ -190,7 +189,7 @@ Partial Public Module Procedures
                 ' TabPage branch. A Panel inside a Panel is not entered.
                 If TypeName(Controle) = "Panel" Then
                     For Each Ctrl In Controle.Controls
-                        If TypeName(Ctrl) = "ComboBox" Then
+                        If TypeName(Ctrl) = "ComboBox" AndAlso Ctrl.Items.Count > 0 Then
                             Ctrl.SelectedIndex = 0
                         End If
                         If TypeName(Ctrl) = "Label" And Left(Ctrl.Name, 3) = "lbl" Then
@@ -216,7 +215,7 @@ Partial Public Module Procedures
                         End If
                         If TypeName(Ctrl) = "GroupBox" Then
                             For Each Ctr In Ctrl.Controls
-                                If TypeName(Ctr) = "ComboBox" Then
+                                If TypeName(Ctr) = "ComboBox" AndAlso Ctr.Items.Count > 0 Then
                                     Ctr.SelectedIndex = 0
                                 End If
                                 If TypeName(Ctr) = "Label" And Left(Ctr.Name, 3) = "lbl" Then
@@ -244,7 +243,7 @@ Partial Public Module Procedures
                                 ' panel's group box.
                                 If TypeName(Ctr) = "GroupBox" Then
                                     For Each Ctl In Ctr.Controls
-                                        If TypeName(Ctl) = "ComboBox" Then
+                                        If TypeName(Ctl) = "ComboBox" AndAlso Ctl.Items.Count > 0 Then
                                             Ctl.SelectedIndex = 0
                                         End If
                                     Next
@@ -258,7 +257,7 @@ Partial Public Module Procedures
                 ' routine.
                 If TypeName(Controle) = "GroupBox" Then
                     For Each Ctrl In Controle.Controls
-                        If TypeName(Ctrl) = "ComboBox" Then
+                        If TypeName(Ctrl) = "ComboBox" AndAlso Ctrl.Items.Count > 0 Then
                             Ctrl.SelectedIndex = 0
                         End If
                         If TypeName(Ctrl) = "Label" And Left(Ctrl.Name, 3) = "lbl" Then
@@ -284,7 +283,7 @@ Partial Public Module Procedures
                         End If
                         If TypeName(Ctrl) = "GroupBox" Then
                             For Each Ctr In Ctrl.Controls
-                                If TypeName(Ctr) = "ComboBox" Then
+                                If TypeName(Ctr) = "ComboBox" AndAlso Ctr.Items.Count > 0 Then
                                     Ctr.SelectedIndex = 0
                                 End If
                                 If TypeName(Ctr) = "Label" And Left(Ctr.Name, 3) = "lbl" Then
@@ -313,7 +312,7 @@ Partial Public Module Procedures
                                 ' entered.
                                 If TypeName(Ctr) = "GroupBox" Then
                                     For Each Ctl In Ctr.Controls
-                                        If TypeName(Ctl) = "ComboBox" Then
+                                        If TypeName(Ctl) = "ComboBox" AndAlso Ctl.Items.Count > 0 Then
                                             Ctl.SelectedIndex = 0
                                         End If
                                         If TypeName(Ctl) = "Label" And Left(Ctl.Name, 3) = "lbl" Then
@@ -349,7 +348,7 @@ Partial Public Module Procedures
                 ' lists.
                 If TypeName(Controle) = "BindingNavigator" Then
                     For Each Ctrl In Controle.Controls
-                        If TypeName(Ctrl) = "ToolStripComboBoxControl" Then
+                        If TypeName(Ctrl) = "ToolStripComboBoxControl" AndAlso Ctrl.Items.Count > 0 Then
                             Ctrl.SelectedIndex = 0
                         End If
                     Next
