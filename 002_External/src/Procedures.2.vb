@@ -114,7 +114,7 @@ Partial Public Module Procedures
 
                     ' Any button left by an earlier call on the same form is removed first, so
                     ' reopening a form does not add a second one.
-                    For y As Integer = 0 To y2.Items.Count - 1
+                    For y As Integer = y2.Items.Count - 1 To 0 Step -1
                         If y2.Items(y).Name = "btn_Configura_Campos" Then
                             y2.Items.RemoveByKey("btn_Configura_Campos")
                         End If

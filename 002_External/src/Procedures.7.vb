@@ -58,7 +58,7 @@ Partial Public Module Procedures
 
                             ' Dropping an earlier copy by name keeps a single button when this
                             ' runs again on the same form.
-                            For vCont2 As Integer = 0 To (Objeto.Items.Count - 1)
+                            For vCont2 As Integer = (Objeto.Items.Count - 1) To 0 Step -1
                                 If Objeto.Items(vCont2).Name = "btn_Configura_Coluna_Grid" Then
                                     Objeto.Items.RemoveByKey("btn_Configura_Coluna_Grid")
                                 End If

@@ -299,7 +299,7 @@ Partial Public Module Procedures
                             btn_Colunas_Grid.Image = Variaveis.img_Menus.Images.Item(113)
                             ' Any button with this name left from an earlier call is removed
                             ' first, so a reopened form does not get a second one.
-                            For I As Integer = 0 To obj_Controls_Panel.Items.Count - 1
+                            For I As Integer = obj_Controls_Panel.Items.Count - 1 To 0 Step -1
                                 If obj_Controls_Panel.Items(I).Name = "btn_Configura_Coluna_Grid" Then
                                     obj_Controls_Panel.Items.RemoveByKey("btn_Configura_Coluna_Grid")
                                 End If
