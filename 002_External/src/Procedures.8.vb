@@ -14,11 +14,12 @@ Partial Public Module Procedures
     ''' over by column name.
     ''' </summary>
     Private Sub Configura_Colunas_Grid_Normal(ByVal Formulario As Form)
+        Dim rs_ As ADODB.Recordset = Nothing
         Try
             ' NR_Colunas stays at 1 and is written as X_VISIVEL for every inserted row.
             ' Total_Colunas starts at 0 and is counted once on whichever branch runs, and the
             ' button removal at the end reads it.
-            Dim Total_Colunas As Long = 0, Indice_Coluna As Integer, Nome_Grid As String, rs_ As ADODB.Recordset, NR_Colunas As Long = 1
+            Dim Total_Colunas As Long = 0, Indice_Coluna As Integer, Nome_Grid As String, NR_Colunas As Long = 1
             Dim Propriedade_X_Visivel, Propriedade_X_Oculto As String
             Indice_Coluna = 0
             ' Every query and insert in this method uses the screen's Name as DS_FORM_PESQUISA, so
@@ -429,15 +430,14 @@ Partial Public Module Procedures
                                     ' The first saved row opens the UPDATE that hides every column
                                     ' not seen in the old layout. Propriedade_X_Oculto is still
                                     ' empty only on that first pass.
-                                    Propriedade_X_Oculto = Propriedade_X_Oculto & "UPDATE DBO.TBL_CONFIGURACOES_GRID SET X_VISIVEL = 0 WHERE (DS_FORM_PESQUISA = '" & Aspas_Sql(Formulario_Pesquisa.Name) & "') AND (CD_CODUSUARIO = " & Codigo_Usuario & ") AND (DS_COLUNA <> '" & Aspas_Sql(.Fields("DS_COLUNA").Value) & "') AND (DS_NOME_GRID = '" & Aspas_Sql(.Fields("DS_NOME_GRID").Value) & "') " & vbCrLf
+                                    Propriedade_X_Oculto = Propriedade_X_Oculto & "UPDATE DBO.TBL_CONFIGURACOES_GRID SET X_VISIVEL = 0 WHERE (DS_FORM_PESQUISA = '" & Aspas_Sql(Formulario_Pesquisa.Name) & "') AND (CD_CODUSUARIO = " & Codigo_Usuario & ") AND NOT ((DS_COLUNA = '" & Aspas_Sql(.Fields("DS_COLUNA").Value) & "') AND (DS_NOME_GRID = '" & Aspas_Sql(.Fields("DS_NOME_GRID").Value) & "')) " & vbCrLf
                                 Else
-                                    ' Each later row adds its own exclusions to the same single
-                                    ' statement instead of a new UPDATE. So the statement only
-                                    ' reaches rows whose column name matches none of the saved
-                                    ' names and whose grid name equals every saved grid name. For
-                                    ' saved rows A and B of grid G, the statement hides rows of G
-                                    ' with DS_COLUNA <> 'A' AND DS_COLUNA <> 'B'.
-                                    Propriedade_X_Oculto = Propriedade_X_Oculto & "AND (DS_COLUNA <> '" & Aspas_Sql(.Fields("DS_COLUNA").Value) & "') AND (DS_NOME_GRID = '" & Aspas_Sql(.Fields("DS_NOME_GRID").Value) & "')" & vbCrLf
+                                    ' Each later row adds its own column and grid pair to the same
+                                    ' single statement instead of a new UPDATE. So the statement
+                                    ' only reaches rows whose column and grid pair matches none of
+                                    ' the saved pairs. For saved rows A and B of grid G, the
+                                    ' statement hides rows that are neither A of G nor B of G.
+                                    Propriedade_X_Oculto = Propriedade_X_Oculto & "AND NOT ((DS_COLUNA = '" & Aspas_Sql(.Fields("DS_COLUNA").Value) & "') AND (DS_NOME_GRID = '" & Aspas_Sql(.Fields("DS_NOME_GRID").Value) & "'))" & vbCrLf
                                 End If
                                 .MoveNext()
                             Loop
@@ -799,6 +799,7 @@ Partial Public Module Procedures
             ' Any failure is reported with this method's name. The rest of the method, including
             ' the button removal, does not run.
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, "")
+            If rs_ IsNot Nothing AndAlso rs_.State = 1 Then rs_.Close()
         End Try
     End Sub
 
