@@ -87,16 +87,19 @@ Partial Public Module Procedures
                 If R1.RecordCount > 0 Then
                     For Each C1 In Formulario_Pesquisa.Controls
                         If TypeName(C1) = "DataGridView" Then
+                            R1.MoveFirst()
                             While R1.EOF = False
                                 ' CD_INDICE_COLUNA is the grid's column index at the time the row
-                                ' was written. An index the grid no longer has raises an error
-                                ' that goes to the Catch.
+                                ' was written. A row whose index and name do not match a column
+                                ' of this grid belongs to another grid and is skipped.
                                 Coluna_Atual = R1.Fields("CD_INDICE_COLUNA").Value
 
-                                If R1.Fields("X_VISIVEL").Value = True Then
-                                    C1.Columns(Coluna_Atual).Visible = True
-                                Else
-                                    C1.Columns(Coluna_Atual).Visible = False
+                                If Coluna_Atual < C1.ColumnCount AndAlso C1.Columns(Coluna_Atual).Name = CStr(R1.Fields("DS_COLUNA").Value) Then
+                                    If R1.Fields("X_VISIVEL").Value = True Then
+                                        C1.Columns(Coluna_Atual).Visible = True
+                                    Else
+                                        C1.Columns(Coluna_Atual).Visible = False
+                                    End If
                                 End If
                                 R1.MoveNext()
                             End While
@@ -193,13 +196,16 @@ Partial Public Module Procedures
                     If R1.RecordCount > 0 Then
                         For Each C2 In Formulario_Pesquisa.Controls
                             If TypeName(C2) = "DataGridView" Then
+                                R1.MoveFirst()
                                 While R1.EOF = False
                                     Coluna_Atual = R1.Fields("CD_INDICE_COLUNA").Value
 
-                                    If R1.Fields("X_VISIVEL").Value = True Then
-                                        C2.Columns(Coluna_Atual).Visible = True
-                                    Else
-                                        C2.Columns(Coluna_Atual).Visible = False
+                                    If Coluna_Atual < C2.ColumnCount AndAlso C2.Columns(Coluna_Atual).Name = CStr(R1.Fields("DS_COLUNA").Value) Then
+                                        If R1.Fields("X_VISIVEL").Value = True Then
+                                            C2.Columns(Coluna_Atual).Visible = True
+                                        Else
+                                            C2.Columns(Coluna_Atual).Visible = False
+                                        End If
                                     End If
                                     R1.MoveNext()
                                 End While
@@ -209,13 +215,16 @@ Partial Public Module Procedures
                 Else
                     For Each C2 In Formulario_Pesquisa.Controls
                         If TypeName(C2) = "DataGridView" Then
+                            R1.MoveFirst()
                             While R1.EOF = False
                                 Coluna_Atual = R1.Fields("CD_INDICE_COLUNA").Value
 
-                                If R1.Fields("X_VISIVEL").Value = True Then
-                                    C2.Columns(Coluna_Atual).Visible = True
-                                Else
-                                    C2.Columns(Coluna_Atual).Visible = False
+                                If Coluna_Atual < C2.ColumnCount AndAlso C2.Columns(Coluna_Atual).Name = CStr(R1.Fields("DS_COLUNA").Value) Then
+                                    If R1.Fields("X_VISIVEL").Value = True Then
+                                        C2.Columns(Coluna_Atual).Visible = True
+                                    Else
+                                        C2.Columns(Coluna_Atual).Visible = False
+                                    End If
                                 End If
                                 R1.MoveNext()
                             End While
