@@ -62,6 +62,8 @@ Public Class frm_Configuracao_Campos
             sta_Info.Text = "Pronto."
 
         Catch ex As Exception
+            ' Trata_Erros ends the loading indicator itself; the form's own status text is reset here.
+            sta_Info.Text = "Pronto."
             Trata_Erros(ex.Message & Chr(13) & Chr(10) & "Natureza do Evento: " & Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name)
         End Try
     End Sub
@@ -126,8 +128,11 @@ Public Class frm_Configuracao_Campos
     Private Sub btn_Salvar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Salvar.Click
         Dim cmdBuilder As OleDb.OleDbCommandBuilder
         Try
-            ' IsCurrentCellDirty catches a checkbox that was clicked but not yet committed, and
-            ' EndEdit commits that value so the loop below reads it.
+            ' The grid's EndEdit commits a checkbox that was clicked but not yet committed, and
+            ' the binding source's EndEdit ends the row's edit, so that HasChanges sees the
+            ' change even after the user has moved to another cell of the same row.
+            dgv_Pesquisa.EndEdit()
+            Bs_Faturamento.EndEdit()
             If dgv_Pesquisa.IsCurrentCellDirty Or Ds_Faturamento.HasChanges Then
                 dgv_Pesquisa.EndEdit()
                 cmdBuilder = New OleDb.OleDbCommandBuilder(Dt_Adapter_Faturamento)
