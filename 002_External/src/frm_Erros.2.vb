@@ -271,6 +271,7 @@ Partial Public Class frm_Erros
                 End If
 
             End With
+            If RsTabela.State = ObjectStateEnum.adStateOpen Then RsTabela.Close()
             Get_DataType_Coluna_Tabela_Local = True
         Catch Excpt As Exception
             Procedures.Trata_Erros(Excpt.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, "")
