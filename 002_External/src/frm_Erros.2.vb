@@ -126,8 +126,8 @@ Partial Public Class frm_Erros
                 ' non-empty expected value takes the mismatch path.
                 If .RecordCount > 0 Then
                     Select Case .Fields("DATA_TYPE").Value
-                        Case "varchar", "char"
-                            Data_Type = .Fields("DATA_TYPE").Value & "(" & .Fields("CHARACTER_MAXIMUM_LENGTH").Value & ")"
+                        Case "varchar", "char", "nvarchar", "nchar", "varbinary", "binary"
+                            Data_Type = .Fields("DATA_TYPE").Value & "(" & IIf(.Fields("CHARACTER_MAXIMUM_LENGTH").Value = -1, "max", .Fields("CHARACTER_MAXIMUM_LENGTH").Value) & ")"
                         Case "decimal", "numeric"
                             ' Precision and scale are joined by a comma and a space, so
                             ' decimal(18,2) becomes "decimal(18, 2)". The expected string must use

@@ -18,6 +18,9 @@ Partial Public Class frm_Erros
             Dim Rst As ADODB.Recordset
             Dim Sql_Recordset As String
             Dim Sql_NomeDefault As String
+            Dim Sql_Nome_FK As String
+            Dim Sql_Tabela_Pai As String
+            Dim Sql_Campos_Tabela_Pai As String
 
             Dim IntContador As Integer
             Dim Conta_Registro_Tabela As Long
@@ -99,11 +102,13 @@ Partial Public Class frm_Erros
                         ' previous column is never added again.
                         Sql_NomeDefault = ""
                         Sql_Data_Type_Original = Rst.Fields("DATA_TYPE").Value
-                        ' Only varchar and char get a length, and only decimal and numeric get
-                        ' precision and scale. Any other type is written by name alone. For
-                        ' example, decimal with precision 18 and scale 2 gives "decimal(18, 2)".
-                        If Sql_Data_Type_Original = "varchar" OrElse Sql_Data_Type_Original = "char" Then
-                            Sql_Data_Type = Rst.Fields("DATA_TYPE").Value & "(" & Rst.Fields("CHARACTER_MAXIMUM_LENGTH").Value & ")"
+                        ' Only the character and binary types get a length ("max" where it is -1),
+                        ' and only decimal and numeric get precision and scale. Any other type is
+                        ' written by name alone. For example, decimal with precision 18 and scale 2
+                        ' gives "decimal(18, 2)". Get_DataType_Coluna_Tabela_Local builds the local
+                        ' type the same way, so that an unchanged column compares equal.
+                        If Sql_Data_Type_Original = "varchar" OrElse Sql_Data_Type_Original = "char" OrElse Sql_Data_Type_Original = "nvarchar" OrElse Sql_Data_Type_Original = "nchar" OrElse Sql_Data_Type_Original = "varbinary" OrElse Sql_Data_Type_Original = "binary" Then
+                            Sql_Data_Type = Rst.Fields("DATA_TYPE").Value & "(" & IIf(Rst.Fields("CHARACTER_MAXIMUM_LENGTH").Value = -1, "max", Rst.Fields("CHARACTER_MAXIMUM_LENGTH").Value) & ")"
                         ElseIf Sql_Data_Type_Original = "decimal" OrElse Sql_Data_Type_Original = "numeric" Then
                             Sql_Data_Type = Rst.Fields("DATA_TYPE").Value & "(" & Rst.Fields("NUMERIC_PRECISION").Value & ", " & Rst.Fields("NUMERIC_SCALE").Value & ")"
                         Else
@@ -149,7 +154,7 @@ Partial Public Class frm_Erros
                                 If Not Get_DataType_Coluna_Tabela_Local(Sql_Data_Type, Rst.Fields("IS_NULLABLE").Value, IIf(IsDBNull(Rst.Fields("COLUMN_DEFAULT").Value) = True, "", Rst.Fields("COLUMN_DEFAULT").Value), Vetor_Tabela(IntContador), Rst.Fields("COLUMN_NAME").Value, Sql_NomeDefault) Then
                                     ' Pega o Data Type da tabela Local
                                     Sql = Sql & "ALTER TABLE [dbo].[" & Vetor_Tabela(IntContador) & "]" & vbNewLine
-                                    Sql = Sql & "ALTER COLUMN [" & Rst.Fields("COLUMN_NAME").Value & "] " & Sql_Data_Type & " " & Rst.Fields("IS_NULLABLE").Value & vbNewLine
+                                    Sql = Sql & "ALTER COLUMN [" & Rst.Fields("COLUMN_NAME").Value & "] " & Replace(Sql_Data_Type, " IDENTITY(1,1) ", "") & " " & Rst.Fields("IS_NULLABLE").Value & vbNewLine
 
                                     ' The DEFAULT constraint is added only when the comparison
                                     ' above has produced a constraint name.
@@ -219,7 +224,7 @@ Partial Public Class frm_Erros
                 ' Verifica se o Recordset está aberto. Caso esteja, fecha ele.
                 If Rst.State = 1 Then Rst.Close()
 
-                Sql_Recordset = "SELECT DISTINCT INFORMATION_SCHEMA.TABLE_CONSTRAINTS.TABLE_NAME, INFORMATION_SCHEMA.TABLE_CONSTRAINTS.CONSTRAINT_NAME, INFORMATION_SCHEMA.TABLE_CONSTRAINTS.CONSTRAINT_TYPE, INFORMATION_SCHEMA.KEY_COLUMN_USAGE.COLUMN_NAME FROM INFORMATION_SCHEMA.TABLE_CONSTRAINTS INNER JOIN INFORMATION_SCHEMA.KEY_COLUMN_USAGE ON INFORMATION_SCHEMA.TABLE_CONSTRAINTS.CONSTRAINT_NAME = INFORMATION_SCHEMA.KEY_COLUMN_USAGE.CONSTRAINT_NAME WHERE INFORMATION_SCHEMA.TABLE_CONSTRAINTS.TABLE_NAME = '" & Vetor_Tabela(IntContador) & "' AND INFORMATION_SCHEMA.TABLE_CONSTRAINTS.CONSTRAINT_TYPE = 'PRIMARY KEY'"
+                Sql_Recordset = "SELECT DISTINCT INFORMATION_SCHEMA.TABLE_CONSTRAINTS.TABLE_NAME, INFORMATION_SCHEMA.TABLE_CONSTRAINTS.CONSTRAINT_NAME, INFORMATION_SCHEMA.TABLE_CONSTRAINTS.CONSTRAINT_TYPE, INFORMATION_SCHEMA.KEY_COLUMN_USAGE.COLUMN_NAME, INFORMATION_SCHEMA.KEY_COLUMN_USAGE.ORDINAL_POSITION FROM INFORMATION_SCHEMA.TABLE_CONSTRAINTS INNER JOIN INFORMATION_SCHEMA.KEY_COLUMN_USAGE ON INFORMATION_SCHEMA.TABLE_CONSTRAINTS.CONSTRAINT_NAME = INFORMATION_SCHEMA.KEY_COLUMN_USAGE.CONSTRAINT_NAME WHERE INFORMATION_SCHEMA.TABLE_CONSTRAINTS.TABLE_NAME = '" & Vetor_Tabela(IntContador) & "' AND INFORMATION_SCHEMA.TABLE_CONSTRAINTS.CONSTRAINT_TYPE = 'PRIMARY KEY' ORDER BY INFORMATION_SCHEMA.KEY_COLUMN_USAGE.ORDINAL_POSITION"
                 Rst.Open(Sql_Recordset, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockReadOnly)
                 Sql_Recordset = String.Empty
 
@@ -252,13 +257,14 @@ Partial Public Class frm_Erros
                         End If
                         Sql = Sql & ")" & vbNewLine
 
-                        ' Runs once. Any error from the ALTER TABLE is discarded, and the table
+                        ' Runs once. Any error from the ALTER TABLE is reported, and the table
                         ' keeps no primary key.
                         Do
                             Try
                                 ' Executa o Script para gerar a tabela
                                 CnBanco.Execute(Sql)
                             Catch ex As Exception
+                                Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, "")
                             End Try
                             Exit Do
                         Loop While (True)
@@ -279,7 +285,7 @@ Partial Public Class frm_Erros
 
                 ' Each row pairs one child column with the parent column at the same
                 ' ORDINAL_POSITION within the referenced key.
-                Sql_Recordset = "SELECT TBL_FILHO.CONSTRAINT_NAME AS 'FK_NOME', TBL_FILHO.TABLE_NAME AS 'TBL_FILHO', TBL_PAI.TABLE_NAME AS 'TBL_PAI', TBL_FILHO.COLUMN_NAME AS 'TBL_FILHO_COLUNA', TBL_PAI.COLUMN_NAME AS 'TBL_PAI_COLUNA' FROM INFORMATION_SCHEMA.REFERENTIAL_CONSTRAINTS CHAVE JOIN INFORMATION_SCHEMA.KEY_COLUMN_USAGE TBL_FILHO ON TBL_FILHO.CONSTRAINT_CATALOG = CHAVE.CONSTRAINT_CATALOG AND TBL_FILHO.CONSTRAINT_SCHEMA = CHAVE.CONSTRAINT_SCHEMA AND TBL_FILHO.CONSTRAINT_NAME = CHAVE.CONSTRAINT_NAME JOIN INFORMATION_SCHEMA.KEY_COLUMN_USAGE TBL_PAI ON TBL_PAI.CONSTRAINT_CATALOG = CHAVE.UNIQUE_CONSTRAINT_CATALOG AND TBL_PAI.CONSTRAINT_SCHEMA = CHAVE.UNIQUE_CONSTRAINT_SCHEMA AND TBL_PAI.CONSTRAINT_NAME = CHAVE.UNIQUE_CONSTRAINT_NAME AND TBL_PAI.ORDINAL_POSITION = TBL_FILHO.ORDINAL_POSITION WHERE TBL_FILHO.TABLE_NAME = '" & Vetor_Tabela(IntContador) & "'"
+                Sql_Recordset = "SELECT TBL_FILHO.CONSTRAINT_NAME AS 'FK_NOME', TBL_FILHO.TABLE_NAME AS 'TBL_FILHO', TBL_PAI.TABLE_NAME AS 'TBL_PAI', TBL_FILHO.COLUMN_NAME AS 'TBL_FILHO_COLUNA', TBL_PAI.COLUMN_NAME AS 'TBL_PAI_COLUNA' FROM INFORMATION_SCHEMA.REFERENTIAL_CONSTRAINTS CHAVE JOIN INFORMATION_SCHEMA.KEY_COLUMN_USAGE TBL_FILHO ON TBL_FILHO.CONSTRAINT_CATALOG = CHAVE.CONSTRAINT_CATALOG AND TBL_FILHO.CONSTRAINT_SCHEMA = CHAVE.CONSTRAINT_SCHEMA AND TBL_FILHO.CONSTRAINT_NAME = CHAVE.CONSTRAINT_NAME JOIN INFORMATION_SCHEMA.KEY_COLUMN_USAGE TBL_PAI ON TBL_PAI.CONSTRAINT_CATALOG = CHAVE.UNIQUE_CONSTRAINT_CATALOG AND TBL_PAI.CONSTRAINT_SCHEMA = CHAVE.UNIQUE_CONSTRAINT_SCHEMA AND TBL_PAI.CONSTRAINT_NAME = CHAVE.UNIQUE_CONSTRAINT_NAME AND TBL_PAI.ORDINAL_POSITION = TBL_FILHO.ORDINAL_POSITION WHERE TBL_FILHO.TABLE_NAME = '" & Vetor_Tabela(IntContador) & "' ORDER BY TBL_FILHO.CONSTRAINT_NAME, TBL_FILHO.ORDINAL_POSITION"
                 Rst.Open(Sql_Recordset, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockReadOnly)
                 Sql_Recordset = String.Empty
 
@@ -299,7 +305,22 @@ Partial Public Class frm_Erros
                             ' WITH CHECK validates existing local rows. If they violate the
                             ' reference, the statement fails and the error is swallowed below.
                             Sql = Sql & "ALTER TABLE [dbo].[" & Vetor_Tabela(IntContador) & "] WITH CHECK " & vbNewLine
-                            Sql = Sql & "ADD CONSTRAINT [" & Rst.Fields("FK_NOME").Value & "] FOREIGN KEY ([" & Rst.Fields("TBL_FILHO_COLUNA").Value & "]) REFERENCES [dbo].[" & Rst.Fields("TBL_PAI").Value & "] ([" & Rst.Fields("TBL_PAI_COLUNA").Value & "]) ON UPDATE NO ACTION ON DELETE NO ACTION" & vbNewLine
+                            Sql_Nome_FK = Rst.Fields("FK_NOME").Value
+                            Sql_Tabela_Pai = Rst.Fields("TBL_PAI").Value
+                            Sql_Campos_Tabela_Foreign_Key = ""
+                            Sql_Campos_Tabela_Pai = ""
+                            ' Gathers every column of this key and stops on its last row, so the
+                            ' MoveNext below passes on to the next key.
+                            Do
+                                Sql_Campos_Tabela_Foreign_Key = Sql_Campos_Tabela_Foreign_Key & IIf(Sql_Campos_Tabela_Foreign_Key = "", "", ", ") & "[" & Rst.Fields("TBL_FILHO_COLUNA").Value & "]"
+                                Sql_Campos_Tabela_Pai = Sql_Campos_Tabela_Pai & IIf(Sql_Campos_Tabela_Pai = "", "", ", ") & "[" & Rst.Fields("TBL_PAI_COLUNA").Value & "]"
+                                Rst.MoveNext()
+                                If Rst.EOF OrElse Rst.Fields("FK_NOME").Value <> Sql_Nome_FK Then
+                                    Rst.MovePrevious()
+                                    Exit Do
+                                End If
+                            Loop
+                            Sql = Sql & "ADD CONSTRAINT [" & Sql_Nome_FK & "] FOREIGN KEY (" & Sql_Campos_Tabela_Foreign_Key & ") REFERENCES [dbo].[" & Sql_Tabela_Pai & "] (" & Sql_Campos_Tabela_Pai & ") ON UPDATE NO ACTION ON DELETE NO ACTION" & vbNewLine
 
                             ' Runs once. MoveNext is called on both paths, so a rejected foreign
                             ' key does not stop the remaining rows.
@@ -337,12 +358,11 @@ Partial Public Class frm_Erros
 
                     Conta_Registro_Tabela = 0
                     If Rst.RecordCount > 0 Then
-                        ' Existence is looked up once, by the name of the first trigger row. That
-                        ' single count decides between ALTER and CREATE for every trigger of this
-                        ' table.
-                        Conta_Registro_Tabela = Busca_Count("SYS.TRIGGERS", "NAME = '" & Rst.Fields("NOME_TRIGGER").Value & "'")
-
+                        ' Existence is looked up for each trigger row by its name. That count
+                        ' decides between ALTER and CREATE for that trigger.
                         Do While Not Rst.EOF
+                            Conta_Registro_Tabela = Busca_Count("SYS.TRIGGERS", "NAME = '" & Rst.Fields("NOME_TRIGGER").Value & "'")
+
                             If Conta_Registro_Tabela > 0 Then
                                 st_Status.Text = "Aguarde... Atualizando Gatilho."
                                 Application.DoEvents()
@@ -430,14 +450,14 @@ Partial Public Class frm_Erros
                         'Execute o Script para gerar a tabela
                         Sql = String.Empty
                         Sql = Rst.Fields("DEFINITION").Value
-                        ' Brackets are removed from the whole definition so that the header can be
-                        ' matched as plain text.
-                        Sql = Replace(Sql, "[", "")
-                        Sql = Replace(Sql, "]", "")
-                        ' Replace is case-sensitive by default, so WITH ENCRYPTION is inserted
-                        ' only when the header reads exactly "CREATE VIEW DBO." plus the view
-                        ' name, once the brackets have been removed.
-                        Sql = Replace(Sql, "CREATE VIEW DBO." & Rst.Fields("NAME").Value, "CREATE VIEW DBO." & Rst.Fields("NAME").Value & vbNewLine & " WITH ENCRYPTION " & vbNewLine)
+                        ' Brackets are removed from the view name in the header only, so that the
+                        ' header can be matched as plain text.
+                        Sql = Replace(Sql, "[dbo].[" & Rst.Fields("NAME").Value & "]", "dbo." & Rst.Fields("NAME").Value, 1, 1, CompareMethod.Text)
+                        Sql = Replace(Sql, "dbo.[" & Rst.Fields("NAME").Value & "]", "dbo." & Rst.Fields("NAME").Value, 1, 1, CompareMethod.Text)
+                        ' The match ignores case, so WITH ENCRYPTION is inserted when the header
+                        ' reads "CREATE VIEW DBO." plus the view name in any case, once the
+                        ' brackets have been removed.
+                        Sql = Replace(Sql, "CREATE VIEW DBO." & Rst.Fields("NAME").Value, "CREATE VIEW DBO." & Rst.Fields("NAME").Value & vbNewLine & " WITH ENCRYPTION " & vbNewLine, 1, -1, CompareMethod.Text)
 
                         If Conta_Registro_View > 0 Then
                             st_Status.Text = "Aguarde... Atualizando Tabela - Views."
@@ -470,6 +490,8 @@ Partial Public Class frm_Erros
         Catch ex As Exception
             ' Any error outside the inner handlers ends the whole run and is reported with the
             ' method name.
+            btn_OK.Enabled = True
+            Me.Cursor = Cursors.Default
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, "")
         End Try
     End Sub

@@ -187,6 +187,11 @@ namespace ADODB
             if (EOF) throw Connection.Fail("Either BOF or EOF is True, or the current record has been deleted. Requested operation requires a current record.");
             Move(_deleted ? _pos : _pos + 1);
         }
+        public void MovePrevious()
+        {
+            if (BOF) throw Connection.Fail("Either BOF or EOF is True, or the current record has been deleted. Requested operation requires a current record.");
+            Move(_pos - 1);
+        }
         public void MoveFirst() => Move(0);
         public void MoveLast() => Move(Open().Count - 1);
 
