@@ -191,7 +191,7 @@ Module Procedures
 
         Dim car_sem_acento As String = "aeiouAEIOUaeiouc" +
                                        "AEIOUaeiouAEIOUCaoAO" +
-                                       "aeiouAEIOUAAAAAAAAAA"
+                                       "aeiouAEIOU"
 
         Dim i As Integer
         Dim posicao As Integer
@@ -201,7 +201,7 @@ Module Procedures
 
             If car_acento.IndexOf(Convert.ToChar(palavra.Substring(i, 1))) >= 0 Then
                 posicao = car_acento.IndexOf(Convert.ToChar(palavra.Substring(i, 1)))
-                nova_str = nova_str + car_sem_acento.Substring(posicao, 1)
+                If posicao < car_sem_acento.Length Then nova_str = nova_str + car_sem_acento.Substring(posicao, 1)
             Else
                 nova_str = nova_str + palavra.Substring(i, 1)
             End If
@@ -232,7 +232,7 @@ Module Procedures
             With rs
                 .ActiveConnection = CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
-                sql = "Select IDENT_CURRENT('" & Tabela
+                sql = "Select IDENT_CURRENT('" & Tabela & "') As [Codigo]"
                 .Open(sql, CursorType:=ADODB.CursorTypeEnum.adOpenDynamic, LockType:=ADODB.LockTypeEnum.adLockReadOnly)
                 sql = vbNullString
                 If Not IsDBNull(.Fields("Codigo").Value) Then
@@ -271,6 +271,7 @@ Module Procedures
                 .Open(sql, CursorType:=ADODB.CursorTypeEnum.adOpenDynamic, LockType:=ADODB.LockTypeEnum.adLockReadOnly)
                 sql = vbNullString
                 Busca_Count = .Fields("Quantos").Value
+                .Close()
             End With
 
         Catch ex As Exception
@@ -305,10 +306,12 @@ Module Procedures
                 If .RecordCount > 0 Then
                     If Not IsDBNull(.Fields(Chave).Value) Then
                         Busca_Campo_Tabela = .Fields(Chave).Value
+                        .Close()
                         Exit Function
                     End If
                 Else
                     Busca_Campo_Tabela = ""
+                    .Close()
                     Exit Function
                 End If
 
@@ -345,6 +348,7 @@ Module Procedures
                 .Open(sql, CursorType:=ADODB.CursorTypeEnum.adOpenDynamic, LockType:=ADODB.LockTypeEnum.adLockReadOnly)
                 sql = vbNullString
                 Busca_Count_Log = .Fields("Quantos").Value
+                .Close()
             End With
 
         Catch ex As Exception
@@ -380,10 +384,12 @@ Module Procedures
                 If .RecordCount > 0 Then
                     If Not IsDBNull(.Fields(Chave).Value) Then
                         Busca_Campo_Tabela_Log = .Fields(Chave).Value
+                        .Close()
                         Exit Function
                     End If
                 Else
                     Busca_Campo_Tabela_Log = ""
+                    .Close()
                     Exit Function
                 End If
 
@@ -412,19 +418,25 @@ Module Procedures
                 sql = vbNullString
                 Select Case Comando
                     Case 1
-                        Busca_DataHora_Servidor = Format(.Fields("DataHora").Value, "MM/dd/yyyy HH:mm:ss")
+                        Dim dt As Date = .Fields("DataHora").Value
+                        Busca_DataHora_Servidor = dt.AddTicks(-(dt.Ticks Mod TimeSpan.TicksPerSecond))
+                        .Close()
                         Exit Function
                     Case 2
-                        Busca_DataHora_Servidor = Format(.Fields("DataHora").Value, "MM/dd/yyyy")
+                        Busca_DataHora_Servidor = CDate(.Fields("DataHora").Value).Date
+                        .Close()
                         Exit Function
                     Case 3
-                        Busca_DataHora_Servidor = Format(.Fields("DataHora").Value, "dd/MM/yyyy")
+                        Busca_DataHora_Servidor = CDate(.Fields("DataHora").Value).Date
+                        .Close()
                         Exit Function
                     Case 4
                         Busca_DataHora_Servidor = Format(.Fields("DataHora").Value, "HH:mm")
+                        .Close()
                         Exit Function
                     Case 5
                         Busca_DataHora_Servidor = .Fields("DataHora").Value
+                        .Close()
                         Exit Function
                 End Select
                 .Close()
