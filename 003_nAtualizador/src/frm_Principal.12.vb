@@ -15,8 +15,9 @@ Partial Public Class frm_Principal
     ''' records.
     ''' </summary>
     Private Sub Gerar_PEFIN_Baixas()
+        Dim Rst_Dados As New ADODB.Recordset
+        Dim Rst_Dados_Postgre As New ADODB.Recordset
         Try
-            Dim Rst_Dados As New ADODB.Recordset
             Dim strsql As String = ""
             With Rst_Dados
                 .ActiveConnection = CnBanco_Limpa
@@ -28,17 +29,16 @@ Partial Public Class frm_Principal
                 ' form events run before this method finishes.
                 Application.DoEvents()
                 If .State = 1 Then .Close()
-                strsql = "SELECT SP_Codigo_Baixa From penfin_Baixas"
+                strsql = "SELECT SP_Codigo_Baixa, SP_Nome_Baixa, SP_Sigla_baixa From penfin_Baixas"
                 .Open(strsql, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockReadOnly)
                 strsql = ""
-                Dim Rst_Dados_Postgre As New ADODB.Recordset
                 With Rst_Dados_Postgre
                     .ActiveConnection = Procedures.CnBanco
                     .CursorLocation = ADODB.CursorLocationEnum.adUseClient
                     st_Status.Text = "Abrindo Baixas. Aguarde ..."
                     Application.DoEvents()
                     If .State = 1 Then .Close()
-                    strsql = "SELECT SP_Codigo_Baixa From penfin_Baixas"
+                    strsql = "SELECT cod From penfin_Baixas"
                     .Open(strsql, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockReadOnly)
                     strsql = ""
                 End With
@@ -78,14 +78,18 @@ Partial Public Class frm_Principal
             ' The message and the method name are added to Erros rather than shown, so several
             ' failures can be reported together later.
             Erros = Erros & vbNewLine & "Sub: " & System.Reflection.MethodInfo.GetCurrentMethod.Name & vbNewLine & " Descrição: " & ex.Message & vbNewLine
+        Finally
+            If Rst_Dados IsNot Nothing AndAlso Rst_Dados.State = 1 Then Rst_Dados.Close()
+            If Rst_Dados_Postgre.State = 1 Then Rst_Dados_Postgre.Close()
         End Try
     End Sub
     ''' <summary>
     ''' Same flow as Gerar_PEFIN_Baixas, applied to accounting natures.
     ''' </summary>
     Private Sub Gerar_PEFIN_Naturezas()
+        Dim Rst_Dados As New ADODB.Recordset
+        Dim Rst_Dados_Postgre As New ADODB.Recordset
         Try
-            Dim Rst_Dados As New ADODB.Recordset
             Dim strsql As String = ""
             With Rst_Dados
                 .ActiveConnection = CnBanco_Limpa
@@ -93,17 +97,16 @@ Partial Public Class frm_Principal
                 st_Status.Text = "Abrindo naturezas. Aguarde ..."
                 Application.DoEvents()
                 If .State = 1 Then .Close()
-                strsql = "SELECT SP_Codigo_Natureza From penfin_naturezas"
+                strsql = "SELECT SP_Codigo_Natureza, SP_Cod_Contabil, SP_Cod_Cont_Spread, sp_desc_natureza From penfin_naturezas"
                 .Open(strsql, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockReadOnly)
                 strsql = ""
-                Dim Rst_Dados_Postgre As New ADODB.Recordset
                 With Rst_Dados_Postgre
                     .ActiveConnection = Procedures.CnBanco
                     .CursorLocation = ADODB.CursorLocationEnum.adUseClient
                     st_Status.Text = "Abrindo naturezas. Aguarde ..."
                     Application.DoEvents()
                     If .State = 1 Then .Close()
-                    strsql = "SELECT SP_Codigo_Natureza From penfin_naturezas"
+                    strsql = "SELECT cod From penfin_naturezas"
                     .Open(strsql, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockReadOnly)
                     strsql = ""
                 End With
@@ -117,7 +120,8 @@ Partial Public Class frm_Principal
                             Application.DoEvents()
                             ' The same Null and apostrophe handling is applied to every value
                             ' placed in the statement.
-                            Dim Rst_Insere As ADODB.Recordset = CnBanco.Execute("INSERT INTO penfin_naturezas (cod,codcontabil,codcontabil2,desc) VALUES ('" & _
+                            Dim Rst_Insere As ADODB.Recordset = CnBanco.Execute("INSERT INTO penfin_naturezas (cod,codcontabil,codcontabil2,[desc]) VALUES ('" & _
+                                                    Replace(Rst_Dados.Fields("SP_Codigo_Natureza").Value & "", "'", "''") & "','" & _
                                                     Replace(Rst_Dados.Fields("SP_Cod_Contabil").Value & "", "'", "''") & "','" & _
                                                     Replace(Rst_Dados.Fields("SP_Cod_Cont_Spread").Value & "", "'", "''") & "','" & _
                                                     Replace(Rst_Dados.Fields("sp_desc_natureza").Value & "", "'", "''") & "')")
@@ -133,6 +137,9 @@ Partial Public Class frm_Principal
             lst_Atualizacao.Items.Add("Tratando Naturezas")
             lst_Atualizacao.SetSelected(lst_Atualizacao.Items.Count - 1, True)
             Erros = Erros & vbNewLine & "Sub: " & System.Reflection.MethodInfo.GetCurrentMethod.Name & vbNewLine & " Descrição: " & ex.Message & vbNewLine
+        Finally
+            If Rst_Dados IsNot Nothing AndAlso Rst_Dados.State = 1 Then Rst_Dados.Close()
+            If Rst_Dados_Postgre.State = 1 Then Rst_Dados_Postgre.Close()
         End Try
     End Sub
 
@@ -148,8 +155,8 @@ Partial Public Class frm_Principal
             Dim Rst_CompraVenda As ADODB.Recordset
             ' And, unlike AndAlso, evaluates both sides, so both counts are queried even when the
             ' first one is zero.
-            If Busca_Count("cp_entidades", "WHERE sp_ultimo_resale is not null") > 0 _
-                And Busca_Count("cp_entidades", "WHERE sp_ultima_compra is not null") > 0 Then
+            If Busca_Count("cp_entidades", "sp_ultimo_resale is not null") > 0 _
+                And Busca_Count("cp_entidades", "sp_ultima_compra is not null") > 0 Then
                 st_Status.Text = "Buscando Atualizações nas Compras ou Vendas"
                 Application.DoEvents()
                 Rst_CompraVenda = New ADODB.RecordsetClass
@@ -198,8 +205,8 @@ Partial Public Class frm_Principal
                     Rst_CompraVenda = Nothing
                 End With
             End If
-            If Busca_Count("cp_entidades", "WHERE sp_ultimo_resale is not null") > 0 _
-             And Busca_Count("cp_entidades", "WHERE sp_ultima_compra is not null") > 0 Then
+            If Busca_Count("sv_entidades", "sp_ultimo_resale is not null") > 0 _
+             And Busca_Count("sv_entidades", "sp_ultima_compra is not null") > 0 Then
                 st_Status.Text = "Buscando Atualizações nas Compras ou Vendas"
                 Application.DoEvents()
                 Dim Rst_CompraVenda2 As New ADODB.RecordsetClass
