@@ -29,7 +29,7 @@ Partial Public Class frm_Principal
             If X_Log = False Then
                 ' Single quotes in the names are doubled so they stay inside the lookup's string
                 ' literals.
-                If Busca_Count("Select * from Sysobjects", " where xtype='U' and name = '" & Replace(Tabela, "'", "''") & "'.Syscolumns where Id like 'XXX' and name = '" & Replace(Coluna_Name, "'", "''") & "'") > 0 Then
+                If Busca_Count("Syscolumns", "Id in (select Id from Sysobjects where xtype='U' and name = '" & Replace(Tabela, "'", "''") & "') and name = '" & Replace(Coluna_Name, "'", "''") & "'") > 0 Then
                     lst_Atualizacao.Items.Add("Excluído coluna: " & Coluna_Name & " da tabela: " & Tabela)
                     ' Selecting the last item scrolls the list to the newest entry.
                     lst_Atualizacao.SetSelected(lst_Atualizacao.Items.Count - 1, True)
@@ -42,7 +42,7 @@ Partial Public Class frm_Principal
                     CnBanco.Execute(S)
                 End If
             Else
-                If Busca_Count_Log("Select * from Sysobjects", " where xtype='U' and name = '" & Replace(Tabela, "'", "''") & "'.Syscolumns where Id like 'XXX' and name = '" & Replace(Coluna_Name, "'", "''") & "'") > 0 Then
+                If Busca_Count_Log("Syscolumns", "Id in (select Id from Sysobjects where xtype='U' and name = '" & Replace(Tabela, "'", "''") & "') and name = '" & Replace(Coluna_Name, "'", "''") & "'") > 0 Then
                     lst_Atualizacao.Items.Add("Excluído coluna: " & Coluna_Name & " da tabela: " & Tabela)
                     lst_Atualizacao.SetSelected(lst_Atualizacao.Items.Count - 1, True)
                     st_Status.Text = "Excluindo campo: " & Coluna_Name & " da tabela: " & Tabela & " ..."
@@ -70,7 +70,7 @@ Partial Public Class frm_Principal
             If X_Log = False Then
                 ' The lookup matches the index name alone, in any table. Tabela is used only in
                 ' the DROP statement.
-                If Busca_Count("Select * from sys.indexes", " where name = '" & Replace(Index_Name, "'", "''") & "'") > 0 Then
+                If Busca_Count("sys.indexes", "name = '" & Replace(Index_Name, "'", "''") & "'") > 0 Then
                     lst_Atualizacao.Items.Add("Excluindo índice: " & Index_Name)
                     lst_Atualizacao.SetSelected(lst_Atualizacao.Items.Count - 1, True)
                     st_Status.Text = "Excluindo índice: " & Index_Name & " ..."
@@ -78,7 +78,7 @@ Partial Public Class frm_Principal
                     CnBanco.Execute("drop index " & Index_Name & " " & "on " & Tabela & " ")
                 End If
             Else
-                If Busca_Count_Log("Select * from sys.indexes", " where name = '" & Replace(Index_Name, "'", "''") & "'") > 0 Then
+                If Busca_Count_Log("sys.indexes", "name = '" & Replace(Index_Name, "'", "''") & "'") > 0 Then
                     lst_Atualizacao.Items.Add("Excluindo índice: " & Index_Name)
                     lst_Atualizacao.SetSelected(lst_Atualizacao.Items.Count - 1, True)
                     st_Status.Text = "Excluindo índice: " & Index_Name & " ..."
