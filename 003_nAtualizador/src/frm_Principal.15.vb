@@ -174,9 +174,9 @@ Partial Public Class frm_Principal
                     ' These cleanup steps run inside the Select, so they execute even when the
                     ' method is only asked to count changes.
                     Try
-                        ' The guard counts rows in CAD_SOC_COMPLEMENT. The delete below touches
+                        ' The guard counts rows in META_ITEM. The delete below touches
                         ' only AUD_CRITICA and META_ITEM.
-                        If Procedures.Busca_Count("CAD_SOC_COMPLEMENT", "ITEM_NAME='MIGRATION_GROUP'") > 0 Then
+                        If Procedures.Busca_Count("META_ITEM", "ITEM_NAME='MIGRATION_GROUP'") > 0 Then
                             Me.lst_Atualizacao.Items.Add("Excluindo MIGRATION_GROUP ")
                             Me.lst_Atualizacao.SetSelected((lst_Atualizacao.Items.Count - 1), True)
                             Me.st_Status.Text = "Excluindo MIGRATION_GROUP "
@@ -196,7 +196,7 @@ Partial Public Class frm_Principal
                     End Try
 
                     Try
-                        If Procedures.Busca_Count("CAD_SOC_COMPLEMENT", "ITEM_NAME='PURCHASING_GROUP'") > 0 Then
+                        If Procedures.Busca_Count("META_ITEM", "ITEM_NAME='PURCHASING_GROUP'") > 0 Then
                             Me.lst_Atualizacao.Items.Add("Excluindo PURCHASING_GROUP ")
                             Me.lst_Atualizacao.SetSelected((lst_Atualizacao.Items.Count - 1), True)
                             Me.st_Status.Text = "Excluindo PURCHASING_GROUP "
@@ -212,7 +212,7 @@ Partial Public Class frm_Principal
                     End Try
 
                     Try
-                        If Procedures.Busca_Count("CAD_SOC_COMPLEMENT", "ITEM_NAME='SEGMENTATION_SOURCE_3'") > 0 Then
+                        If Procedures.Busca_Count("META_ITEM", "ITEM_NAME='SEGMENTATION_SOURCE_3'") > 0 Then
                             Me.lst_Atualizacao.Items.Add("Excluindo SEGMENTATION_SOURCE_3 ")
                             Me.lst_Atualizacao.SetSelected((lst_Atualizacao.Items.Count - 1), True)
                             Me.st_Status.Text = "Excluindo SEGMENTATION_SOURCE_3 "
@@ -228,7 +228,7 @@ Partial Public Class frm_Principal
                     End Try
 
                     Try
-                        If Procedures.Busca_Count("CAD_SOC_COMPLEMENT", "ITEM_NAME='FRACTION'") > 0 Then
+                        If Procedures.Busca_Count("META_ITEM", "ITEM_NAME='FRACTION'") > 0 Then
                             Me.lst_Atualizacao.Items.Add("Excluindo FRACTION ")
                             Me.lst_Atualizacao.SetSelected((lst_Atualizacao.Items.Count - 1), True)
                             Me.st_Status.Text = "Excluindo FRACTION "
@@ -244,8 +244,6 @@ Partial Public Class frm_Principal
                     End Try
 
                     Try
-                        ' From here on the guard reads META_ITEM itself, the same table the second
-                        ' statement deletes from.
                         If Procedures.Busca_Count("META_ITEM", "ITEM_NAME='AREA_CODE_OF_CUSTOMER_COMPANY'") > 0 Then
                             Me.lst_Atualizacao.Items.Add("Excluindo AREA_CODE_OF_CUSTOMER_COMPANY ")
                             Me.lst_Atualizacao.SetSelected((lst_Atualizacao.Items.Count - 1), True)
@@ -425,11 +423,11 @@ Partial Public Class frm_Principal
 
                     ' The remote copy has its own Try, so an error in the block above does not
                     ' prevent it.
+                    Dim rs_Remoto As New ADODB.Recordset
                     Try
                         ' Conectar_Remoto must run first, because CnBanco_Limpa is used as the
                         ' source connection right after.
                         Conectar_Remoto()
-                        Dim rs_Remoto As New ADODB.Recordset
                         Dim strSQL As String = ""
                         With rs_Remoto
                             .ActiveConnection = CnBanco_Limpa
@@ -486,6 +484,7 @@ Partial Public Class frm_Principal
                                     ' Without MoveNext the loop would never reach EOF.
                                     .MoveNext()
                                 Loop
+                                rs_Local1.Close()
                             End If
                             Me.lst_Atualizacao.Items.Add("")
                             Me.lst_Atualizacao.SetSelected((lst_Atualizacao.Items.Count - 1), True)
@@ -526,9 +525,10 @@ Partial Public Class frm_Principal
                                     End If
                                     .MoveNext()
                                 Loop
+                                rs_Local2.Close()
                             End If
                             ' Runs only when both passes finish. If an exception occurs, the
-                            ' recordset is left to the catch path.
+                            ' Finally block below closes the recordset.
                             rs_Remoto.Close()
                             rs_Remoto = Nothing
                         End With
@@ -536,6 +536,10 @@ Partial Public Class frm_Principal
                         Me.lst_Atualizacao.Items.Add("")
                         Me.lst_Atualizacao.SetSelected((lst_Atualizacao.Items.Count - 1), True)
                         Me.Erros &= "" & System.Reflection.MethodBase.GetCurrentMethod.Name & "" & EX.Message & ""
+                    Finally
+                        If rs_Remoto IsNot Nothing AndAlso rs_Remoto.State = ADODB.ObjectStateEnum.adStateOpen Then
+                            rs_Remoto.Close()
+                        End If
                     End Try
 
                 Case "6.0.22.0"
@@ -835,6 +839,7 @@ Partial Public Class frm_Principal
                 End If
                 ' The stores below share one Try. If the first command fails, the version write
                 ' and the count record are both skipped.
+                Dim Falha_Gravacao As Boolean = False
                 Try
                     CnBanco_Limpa.Execute("")
                     ' The version is written only when X_Atualiza_Versao is set. The change counts
@@ -857,18 +862,22 @@ Partial Public Class frm_Principal
                         CnBanco.Execute("" & Nr_Quantidade_Alteracoes_Tabelas & "" & Nr_Quantidade_Alteracoes_Views & "" & Versao & "")
                     End If
                 Catch EX As Exception
-                    ' This failure only adds a list entry. It does not add to Me.Erros, and the
-                    ' history call below still runs.
+                    ' This failure adds a list entry and an entry in Me.Erros, and the
+                    ' history call below is skipped.
                     Me.lst_Atualizacao.Items.Add("")
                     Me.lst_Atualizacao.SetSelected((lst_Atualizacao.Items.Count - 1), True)
+                    Me.Erros &= "" & System.Reflection.MethodBase.GetCurrentMethod.Name & "" & EX.Message & ""
+                    Falha_Gravacao = True
                 End Try
                 Me.st_Status.Text = ""
                 System.Windows.Forms.Application.DoEvents()
                 ' The stored version is read back after the writes, so Versao_Patch_DB reflects
                 ' the database rather than the Versao argument.
                 Versao_Patch_DB = Procedures.Busca_Campo_Tabela("", "", "")
-                ' History is recorded even when the store block above failed.
-                Me.Historico_Atualizacao(Versao, "")
+                ' History is recorded only when the store block above succeeded.
+                If Not Falha_Gravacao Then
+                    Me.Historico_Atualizacao(Versao, "")
+                End If
             End If
         Catch ex As Exception
             ' The method name is appended so the handler can tell where the failure came from.
