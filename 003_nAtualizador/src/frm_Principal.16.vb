@@ -144,11 +144,12 @@ Partial Public Class frm_Principal
     ''' containing "secu_crip" to size Vetor_View_Full_Text.
     ''' </summary>
     Private Sub Carrega_Vetor_Alteracoes_Views_Cryptografadas()
+        Dim Rst_Busca_Recordset As ADODB.Recordset = Nothing
         Try
             'Segundo Ponto - Verificação e busca de views;
             Conectar_Remoto()
 
-            ' Same empty-list marker as for procedures: if no count row comes back, Atualiza_Views
+            ' Same empty-list marker as for procedures: if no pending view is counted, Atualiza_Views
             ' is skipped.
             ReDim Vetor_View_Cryptografa(0)
             Vetor_View_Cryptografa(0) = "Tabela_Base.csv"
@@ -156,7 +157,6 @@ Partial Public Class frm_Principal
             st_Status.Text = "Buscando Views..."
             Application.DoEvents()
 
-            Dim Rst_Busca_Recordset As ADODB.Recordset
             Dim Sql As String
             Rst_Busca_Recordset = New Recordset
             Sql = ""
@@ -175,22 +175,21 @@ Partial Public Class frm_Principal
                 ' recordset fails.
                 If Rst_Busca_Recordset.State = 1 Then Rst_Busca_Recordset.Close()
                 Sql = "SELECT " & _
-                                "CAMINHO_ARQUIVO " & _
+                                "COUNT(*) AS CAMINHO_ARQUIVO " & _
                             "FROM " & _
                                 "FALTANTE_EXTERNO_GERAL " & _
                             "WHERE " & _
                                 "TIPO_REGISTRO = 'View' " & _
-                                "AND CHECK_SUM_FEITO_PASTA = 1 " & _
+                                "AND CHECK_SUM_FEITO_PASTA = 0 " & _
                                 "AND CHECK_SUM_FEITO_BASE = 1"
                 ' 2 and 1 are adOpenDynamic and adLockReadOnly; with a client cursor the rows come
                 ' back as a read-only snapshot.
                 .Open(Sql, , 2, 1)
                 Sql = String.Empty
                 Cursor.Current = Cursors.Default
-                If Rst_Busca_Recordset.RecordCount > 0 Then
-                    ' The first row's CAMINHO_ARQUIVO is taken as the highest index, e.g. 120
-                    ' gives 121 slots and a bar maximum of 121; more paged rows than that raise an
-                    ' exception that ends in Trata_Erros.
+                If Rst_Busca_Recordset.RecordCount > 0 AndAlso Rst_Busca_Recordset.Fields("CAMINHO_ARQUIVO").Value > 0 Then
+                    ' CAMINHO_ARQUIVO holds the count of pending view rows, the same rows the pages
+                    ' below read, e.g. 120 gives 121 slots and a bar maximum of 121.
                     ReDim Vetor_View_Cryptografa(Rst_Busca_Recordset.Fields("CAMINHO_ARQUIVO").Value)
                     bar_Progresso.Value = 0
                     bar_Progresso.Maximum = Rst_Busca_Recordset.Fields("CAMINHO_ARQUIVO").Value + 1
@@ -266,12 +265,13 @@ Partial Public Class frm_Principal
             End With
 
 
-            ' The ReDim after the count clears the marker, so once a count row exists
-            ' Atualiza_Views runs even if no page returned rows.
+            ' The ReDim after a nonzero count clears the marker, so Atualiza_Views runs only when
+            ' pending view rows were counted.
             If Vetor_View_Cryptografa(0) <> "Tabela_Base.csv" Then
                 Call Atualiza_Views()
             End If
         Catch oErr As Exception
+            If Rst_Busca_Recordset IsNot Nothing AndAlso Rst_Busca_Recordset.State = 1 Then Rst_Busca_Recordset.Close()
             Call Trata_Erros(oErr.Message & "|" & System.Reflection.MethodBase.GetCurrentMethod().Name)
         End Try
     End Sub
