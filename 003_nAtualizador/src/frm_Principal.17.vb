@@ -95,7 +95,8 @@ Partial Public Class frm_Principal
                                 st_Status.Text = "Atualizando View : "
                                 Application.DoEvents()
 
-                                CnBanco.Execute("delete from sysproperties where ID = OBJECT_ID('" & Mid$(View_Pk_Tabela, 7, Len(View_Pk_Tabela)))
+                                CnBanco.Execute("delete from sysproperties where ID = OBJECT_ID('" & Sub_Caminho_Eco(0) & "')")
+                                CnBanco.Execute(View_Pk_Tabela)
 
                             Else
                                 lst_Atualizacao.Items.Add("Criando View : " & Sub_Caminho_Eco(0))
@@ -105,7 +106,8 @@ Partial Public Class frm_Principal
                                 st_Status.Text = "Criando View : "
                                 Application.DoEvents()
 
-                                CnBanco.Execute("delete from sysproperties where ID = OBJECT_ID('" & Mid$(View_Pk_Tabela, 7, Len(View_Pk_Tabela)))
+                                CnBanco.Execute("delete from sysproperties where ID = OBJECT_ID('" & Sub_Caminho_Eco(0) & "')")
+                                CnBanco.Execute(View_Pk_Tabela)
 
                             End If
 
@@ -259,7 +261,7 @@ Partial Public Class frm_Principal
                                                 ' full text and the loop over tables continues.
                                                 Do While True
                                                     Try
-                                                        Sql_Table = "SYS.sp_executesql N'" & Sql_Table
+                                                        Sql_Table = "SYS.sp_executesql N'" & Replace(Sql_Table, "'", "''") & "'"
                                                         CnBanco.Execute(Sql_Table)
                                                         Exit Do
                                                     Catch ex As Exception
@@ -330,7 +332,7 @@ Partial Public Class frm_Principal
                                                                             Sql_Full_Text = Sql_Full_Text & "" & Nome_Tabela & "" & Nome_Indice & ":"
                                                                             Sql_Full_Text &= ""
 
-                                                                            Sql_Full_Text = "SYS.sp_executesql N'" & Sql_Full_Text
+                                                                            Sql_Full_Text = "SYS.sp_executesql N'" & Replace(Sql_Full_Text, "'", "''") & "'"
                                                                             CnBanco.Execute(Sql_Full_Text)
                                                                         End If
 
