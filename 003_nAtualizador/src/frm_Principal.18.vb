@@ -11,12 +11,14 @@ Partial Public Class frm_Principal
     ''' </summary>
     Private Function Get_DataType_Coluna_Tabela_Local(ByVal Data_Type_Atualizao As String, ByVal Campo_Nulo As String, ByVal Dados_Padrao As String, ByVal Tabela As String, ByVal Coluna_Tabela As String, ByRef Constraint_Name_Default As String, ByVal X_Log As Boolean) As Boolean
 
+        Dim X_RS_Local As New ADODB.Recordset
+        Dim RS_Local As ADODB.Recordset = Nothing
+
         Try
             Dim X_Data_Type As String = ""
             Dim X_Data_Type_Principal As String = ""
             Dim X_Campo_Nulo As String = ""
             Dim X_Dados_Default As String = ""
-            Dim X_RS_Local As New ADODB.Recordset
 
             Dim SQL As String = ""
 
@@ -49,7 +51,7 @@ Partial Public Class frm_Principal
 
             If X_RS_Local.State = 1 Then X_RS_Local.Close()
 
-            SQL = "Select [Nullable], [Dados_Default] From [All_Tab_Columns] Where [Table_Name] = '" & Replace(Tabela, "'", "''") & "' and [Column_Name] = '" & Replace(Coluna_Tabela, "'", "''") & "'"
+            SQL = "Select [Data_Type], [Dados_Longos], [Data_Precision], [Data_Scale], [Nullable], [Dados_Default] From [All_Tab_Columns] Where [Table_Name] = '" & Replace(Tabela, "'", "''") & "' and [Column_Name] = '" & Replace(Coluna_Tabela, "'", "''") & "'"
             X_RS_Local.Open(SQL, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockReadOnly)
             SQL = String.Empty
             ' With no row, the type, nullability and default stay "", so a column missing locally
@@ -96,7 +98,7 @@ Partial Public Class frm_Principal
             If Data_Type_Atualizao <> X_Data_Type Or Campo_Nulo <> X_Campo_Nulo Or Dados_Padrao <> X_Dados_Default Then
 
 
-                Dim RS_Local As New ADODB.Recordset
+                RS_Local = New ADODB.Recordset
 
                 ' The constraint lookup runs on CnBanco_Limpa, so that connection must already be
                 ' open. The drop itself runs on CnBanco or CnBanco_Log, depending on X_Log.
@@ -181,6 +183,10 @@ Partial Public Class frm_Principal
 
         Catch ex As Exception
             Trata_Erros(ex.Message & vbCrLf & vbCrLf & " Funçăo: " & System.Reflection.MethodBase.GetCurrentMethod().Name)
+            If X_RS_Local IsNot Nothing AndAlso X_RS_Local.State = 1 Then X_RS_Local.Close()
+            X_RS_Local = Nothing
+            If RS_Local IsNot Nothing AndAlso RS_Local.State = 1 Then RS_Local.Close()
+            RS_Local = Nothing
         End Try
 
     End Function
