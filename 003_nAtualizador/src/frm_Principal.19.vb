@@ -437,11 +437,12 @@ Partial Public Class frm_Principal
                         Application.DoEvents()
 
                         Registro_Tabela = Busca_Count("", "" & Rst_Limpeza.Fields("").Value & "_ATU")
-                        ' The statement text is read once from the first row's NOME_VIEW and then
-                        ' executed once per row of the table.
-                        Campo_Limpeza_Anterior = Rst_Limpeza.Fields("NOME_VIEW").Value
+                        ' The statement text is read from each row's NOME_VIEW and executed once
+                        ' for that row.
 
                         While Not Rst_Limpeza.EOF
+
+                            Campo_Limpeza_Anterior = Rst_Limpeza.Fields("NOME_VIEW").Value
 
                             lst_Atualizacao.Items.Add("" & Vetor_Tabela(i))
                             lst_Atualizacao.SetSelected(lst_Atualizacao.Items.Count - 1, True)
@@ -796,7 +797,7 @@ Partial Public Class frm_Principal
 
             Next
 
-            Rst_Limpeza.Close()
+            If Rst_Limpeza.State = 1 Then Rst_Limpeza.Close()
 
             Rst_Limpeza = Nothing
 

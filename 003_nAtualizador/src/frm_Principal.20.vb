@@ -301,7 +301,7 @@ Partial Public Class frm_Principal
                     Erros = Erros & "Erro" & vbTab & System.Reflection.MethodBase.GetCurrentMethod().Name & " - " & ex.Message & vbCrLf
                 End Try
 
-                .Close()
+                If .State = ObjectStateEnum.adStateOpen Then .Close()
                 rst_Antiga_Base = Nothing
             End With
             ''------------------------------------------------------------------------------------------

@@ -457,7 +457,7 @@ Partial Public Class frm_Principal
                 End While
                 bar_Progresso.Value += 1
             Next
-            Rst_Tabela_AX.Close()
+            If Rst_Tabela_AX.State = 1 Then Rst_Tabela_AX.Close()
             Rst_Tabela = Nothing
             Rst_Tabela_AX = Nothing
             ' Hands over every error gathered by the per-step catches, which are not raised
