@@ -105,7 +105,7 @@ Partial Public Class frm_Principal
 
                                 bar_Progresso_Tabela.Value = bar_Progresso_Tabela.Value + 1
 
-                                Select Case .Fields("type_name").Value
+                                Select Case Tipo_Dado
                                     Case "varchar", "nvarchar"
                                         Sql_Select = .Fields("type_name").Value & "" & .Fields("").Value & ""
                                     Case "char"
@@ -113,7 +113,7 @@ Partial Public Class frm_Principal
                                     Case "int", "bit"
                                         Sql_Select = .Fields("type_name").Value & "" & .Fields("").Value & "" & .Fields("").Value & ""
                                     Case Else
-                                        Sql_Select = .Fields("type_name").Value
+                                        Sql_Select = Tipo_Dado
                                 End Select
                                 st_Status.Text = "Verificando se a consulta vai retornar algo"
                                 Application.DoEvents()
@@ -129,15 +129,15 @@ Partial Public Class frm_Principal
                                     If Busca_Count_Log("", "Select Count(*) as Total From " & Vetor_Tabela(X) & " where " & Campo & " ") <= 0 Then
                                         Sql_Update = Sql_Update & "if not exists (Select * from " & Vetor_Tabela(X) & " "
                                         If Trim(Tipo_Dado) = "" Then
-                                            Sql_Update = Sql_Update & "where " & Campo & " = " & Sql_Select & "values ('" & .Fields("Entry_Name").Value & "') "
+                                            Sql_Update = Sql_Update & "where " & Campo & " = " & Sql_Select & "values ('" & Replace("" & .Fields("Entry_Name").Value, "'", "''") & "') "
                                         Else
-                                            Sql_Update = Sql_Update & "where " & Campo & " = " & Sql_Select & ", " & Tipo_Dado & "values ('" & .Fields("Entry_Name").Value & "') "
+                                            Sql_Update = Sql_Update & "where " & Campo & " = " & Sql_Select & ", " & Tipo_Dado & "values ('" & Replace("" & .Fields("Entry_Name").Value, "'", "''") & "') "
                                         End If
                                     Else
 
                                         If Get_DataType_Coluna_Tabela_Local(Sql_Select, .Fields("Entry_Name").Value, IIf(Trim(Tipo_Dado) = "", "", Tipo_Dado), Vetor_Tabela(X), Campo, Valor, True) = False Then
                                             Sql_Update = Sql_Update & "if not exists (Select * from " & Vetor_Tabela(X) & " "
-                                            Sql_Update = Sql_Update & "" & Campo & " = " & Sql_Select & "values ('" & .Fields("Entry_Name").Value & "') "
+                                            Sql_Update = Sql_Update & "" & Campo & " = " & Sql_Select & "values ('" & Replace("" & .Fields("Entry_Name").Value, "'", "''") & "') "
 
                                             ' A second guard is added only when Valor is
                                             ' non-blank.
@@ -157,9 +157,9 @@ Partial Public Class frm_Principal
                                         Sql_Update = Sql_Update & " "
 
                                         If Trim(Tipo_Dado) = "" Then
-                                            Sql_Update = Sql_Update & "where ( " & Campo & " = " & Sql_Select & "values ('" & .Fields("Entry_Name").Value & "') "
+                                            Sql_Update = Sql_Update & "where ( " & Campo & " = " & Sql_Select & "values ('" & Replace("" & .Fields("Entry_Name").Value, "'", "''") & "') "
                                         Else
-                                            Sql_Update = Sql_Update & "where ( " & Campo & " = " & Sql_Select & ", " & Tipo_Dado & "values ('" & .Fields("Entry_Name").Value & "') "
+                                            Sql_Update = Sql_Update & "where ( " & Campo & " = " & Sql_Select & ", " & Tipo_Dado & "values ('" & Replace("" & .Fields("Entry_Name").Value, "'", "''") & "') "
                                         End If
                                         Sql_Update = Sql_Update & vbCrLf
                                     End If
@@ -314,6 +314,7 @@ Partial Public Class frm_Principal
             Erros = Erros & "Erro" & vbTab & System.Reflection.MethodBase.GetCurrentMethod().Name & " - " & ex.Message & vbCrLf
             ' Collected errors are kept even when the method stops early.
             Ds_Log_Database = Erros
+            If rst_Antiga_Base IsNot Nothing AndAlso rst_Antiga_Base.State = ObjectStateEnum.adStateOpen Then rst_Antiga_Base.Close()
             Trata_Erros(ex.Message & " - " & System.Reflection.MethodBase.GetCurrentMethod().Name)
         End Try
 
