@@ -16,7 +16,8 @@ Partial Public Class frm_Principal
         Try
             Exit Sub
             Dim Rst_Tabela As ADODB.Recordset
-            Dim Rst_Tabela_AX As ADODB.Recordset
+            Dim Rst_Tabela_AX As New ADODB.Recordset
+            Rst_Tabela_AX.ActiveConnection = Procedures.CnBanco
             Dim Ds_Select, Ds_Alter, Ds_P_Key, Ds_Campo, Ds_DataType, Ds_Coluna_Anterior, Ds_Campo_Where, Ds_Indice, Ds_Chave, Ds_Script_Trigger, Ds_Trigger, Ds_Script_View As String
             Dim I As Integer
             Dim Ln_Quant_Registro, Ln_Count As Long
@@ -117,9 +118,9 @@ Partial Public Class frm_Principal
                                 Ds_Alter = Ds_Alter & "CREATE TABLE " & Vetor_Tabela(I) & " "
                                 Ds_Alter &= " ("
                                 If Trim(Ds_Campo_Where) = "" Then
-                                    Ds_Alter = Ds_Alter & " " & Ds_Campo & " " & Ds_DataType & " AFTER " & Rst_Tabela_AX.Fields("DS_ANTERIOR").Value & Chr(10)
+                                    Ds_Alter = Ds_Alter & " " & Ds_Campo & " " & Ds_DataType & Chr(10)
                                 Else
-                                    Ds_Alter = Ds_Alter & " " & Ds_Campo & " " & Ds_DataType & " DEFAULT " & Ds_Campo_Where & " AFTER " & Rst_Tabela_AX.Fields("DS_ANTERIOR").Value & Chr(10)
+                                    Ds_Alter = Ds_Alter & " " & Ds_Campo & " " & Ds_DataType & " DEFAULT " & Ds_Campo_Where & Chr(10)
                                 End If
                                 Ds_Alter &= ")"
                             End If
@@ -285,11 +286,11 @@ Partial Public Class frm_Principal
                             bar_Progresso_Tabela.Maximum = Rst_Tabela_AX.RecordCount
                             st_Status.Text = "Validando Trigger..."
                             Application.DoEvents()
-                            ' The trigger name and script are read from the first TG_COL row,
-                            ' before the loop. Each row in the loop runs that same statement.
-                            Ln_Count = Procedures.Busca_Count("COUNT", "SELECT COUNT(*) FROM INFORMATION_SCHEMA.TRIGGERS WHERE TRIGGER_NAME = '" & Rst_Tabela_AX.Fields("TG_NAME").Value & "'")
-                            Ds_Script_Trigger = Rst_Tabela_AX.Fields("DS_SCRIPT").Value
+                            ' The trigger name and script are read from each TG_COL row in the
+                            ' loop, so each row runs its own statement.
                             Do While Not Rst_Tabela_AX.EOF
+                                Ln_Count = Procedures.Busca_Count("COUNT", "SELECT COUNT(*) FROM INFORMATION_SCHEMA.TRIGGERS WHERE TRIGGER_NAME = '" & Rst_Tabela_AX.Fields("TG_NAME").Value & "'")
+                                Ds_Script_Trigger = Rst_Tabela_AX.Fields("DS_SCRIPT").Value
                                 lst_Atualizacao.Items.Add("** PROCESSO TRIGGER DA TABELA " & Vetor_Tabela(I))
                                 lst_Atualizacao.SetSelected(lst_Atualizacao.Items.Count - 1, True)
                                 If Ln_Count > 0 Then
