@@ -68,7 +68,7 @@ Partial Public Class frm_Principal
                         End If
 
                         ' Quotes are doubled so a name containing ' stays inside the SQL literal.
-                        Sql = "select name, convert(text,text)text from sysobjects so join syscomments sc on so.id = sc.id where name = '" & Replace(Vetor_Procedure(I), "'", "''") & "'"
+                        Sql = "select name, convert(text,text)text from sysobjects so join syscomments sc on so.id = sc.id where name = '" & Replace(Vetor_Procedure(I), "'", "''") & "' order by sc.colid"
 
                         RsProcedures.Open(Sql, CursorType:=CursorTypeEnum.adOpenDynamic, LockType:=LockTypeEnum.adLockReadOnly)
 
@@ -80,28 +80,37 @@ Partial Public Class frm_Principal
 
                             bar_Progresso_Tabela.Maximum = RsProcedures.RecordCount
 
-                            Ct_Total_Registro = Busca_Count("count( so.name )", "from sysobjects so where name = '" & Replace(Vetor_Procedure(I), "'", "''") & "'")
+                            Ct_Total_Registro = Busca_Count("sysobjects", "name = '" & Replace(Vetor_Procedure(I), "'", "''") & "'")
+
+                            ' A long procedure is stored in several rows, joined here in colid order.
+                            Dim Ds_Texto_Procedure As String = ""
+                            Do While Not RsProcedures.EOF
+                                Ds_Texto_Procedure = Ds_Texto_Procedure & RsProcedures.Fields("Text").Value
+                                RsProcedures.MoveNext()
+                            Loop
 
                             ' The replacement is case-sensitive (Binary) and starts at the first
-                            ' character. A count of -1 replaces every uppercase CREATE in the
-                            ' text, not only the first one.
-                            Ds_Restore_Client_Database = Replace(RsProcedures.Fields("Text").Value, "CREATE", "ALTER", 1, -1, CompareMethod.Binary)
+                            ' character. A count of 1 replaces only the first uppercase CREATE in
+                            ' the text.
+                            Ds_Restore_Client_Database = Replace(Ds_Texto_Procedure, "CREATE", "ALTER", 1, 1, CompareMethod.Binary)
 
                             If Ct_Total_Registro > 0 Then
                                 lst_Atualizacao.Items.Add("   Procedure existe, atualizando - " & Vetor_Procedure(I))
                                 lst_Atualizacao.SetSelected(lst_Atualizacao.Items.Count - 1, True)
                                 st_Status.Text = "Atualizando Procedures do nMivorio"
                                 Application.DoEvents()
-                                ' Mid from position 7 drops the first six characters of the
-                                ' rewritten text. Both branches execute the same statement and
-                                ' differ only in the log line.
-                                CnBanco.Execute("SET QUOTED_IDENTIFIER ON " & vbNewLine & Mid(Ds_Restore_Client_Database, 7, Len(Ds_Restore_Client_Database)))
+                                ' An existing procedure runs the rewritten ALTER text; a missing
+                                ' one runs the original CREATE text. CREATE and ALTER PROCEDURE
+                                ' must start their batch, so the SET runs on its own before them.
+                                CnBanco.Execute("SET QUOTED_IDENTIFIER ON")
+                                CnBanco.Execute(Ds_Restore_Client_Database)
                             Else
                                 lst_Atualizacao.Items.Add("   Procedure nao existe, criando - " & Vetor_Procedure(I))
                                 lst_Atualizacao.SetSelected(lst_Atualizacao.Items.Count - 1, True)
                                 st_Status.Text = "Atualizando Procedures do nMivorio"
                                 Application.DoEvents()
-                                CnBanco.Execute("SET QUOTED_IDENTIFIER ON " & vbNewLine & Mid(Ds_Restore_Client_Database, 7, Len(Ds_Restore_Client_Database)))
+                                CnBanco.Execute("SET QUOTED_IDENTIFIER ON")
+                                CnBanco.Execute(Ds_Texto_Procedure)
                             End If
 
                             bar_Progresso_Tabela.Value = bar_Progresso_Tabela.Value + 1
@@ -127,7 +136,9 @@ Partial Public Class frm_Principal
 
             Next
 
-            RsProcedures.Close()
+            If RsProcedures.State = ADODB.ObjectStateEnum.adStateOpen Then
+                RsProcedures.Close()
+            End If
             RsProcedures = Nothing
 
             lst_Atualizacao.Items.Add("Atualizando Procedures")
@@ -189,9 +200,9 @@ Partial Public Class frm_Principal
                 RsTabela.Close()
             End If
 
-            ' In LIKE the underscore matches any single character, so any name starting with "tmp"
-            ' plus one more character qualifies.
-            Ds_Select_Tabela = "SELECT * FROM sysobjects so WHERE type = 'U' AND so.name LIKE '" & "tmp_" & "%' ORDER BY 1"
+            ' In LIKE the underscore is a wildcard, so it is bracketed to match a literal "tmp_"
+            ' prefix only.
+            Ds_Select_Tabela = "SELECT * FROM sysobjects so WHERE type = 'U' AND so.name LIKE '" & "tmp[_]" & "%' ORDER BY 1"
             RsTempTabela.Open(Ds_Select_Tabela, CursorType:=CursorTypeEnum.adOpenDynamic, LockType:=LockTypeEnum.adLockReadOnly)
 
             Ds_Select_Tabela = String.Empty
@@ -262,13 +273,15 @@ Partial Public Class frm_Principal
 
             st_Status.Text = "Atualizando a Tabela FRETE_NOTA ..."
             Application.DoEvents()
-            ' The insert branch runs only when no CD_FRETE 4 rows are found. Once any exist,
-            ' invoices added later get no row here, and the else branch only updates rows that
-            ' already exist.
-            If Busca_Count("frete_nota", " and CD_FRETE = 4") <= 0 Then
+            ' The insert branch runs when no CD_FRETE 4 rows are found. Once any exist, the else
+            ' branch adds rows for invoices that have none, then updates the rows.
+            If Busca_Count("frete_nota", "CD_FRETE = 4") <= 0 Then
                 CnBanco.Execute("insert into frete_nota (NR_NOTA, SERIE, CD_DEPOSITO, CD_FRETE, DATA_HORA_FRETE, TOTAL_NOTA, PC_FRETE, VL_FRETE) " & vbNewLine &
                                 "SELECT NR_NOTA, SERIE, CD_DEPOSITO, 4, getdate(), 0, 0, 0 FROM Wfat_Nota where SERIE = 'E'")
             Else
+                CnBanco.Execute("insert into frete_nota (NR_NOTA, SERIE, CD_DEPOSITO, CD_FRETE, DATA_HORA_FRETE, TOTAL_NOTA, PC_FRETE, VL_FRETE) " & vbNewLine &
+                                "SELECT wn.NR_NOTA, wn.SERIE, wn.CD_DEPOSITO, 4, getdate(), 0, 0, 0 FROM Wfat_Nota wn where wn.SERIE = 'E' " & vbNewLine &
+                                "and not exists (select 1 from frete_nota fn where fn.NR_NOTA = wn.NR_NOTA and fn.SERIE = wn.SERIE and fn.CD_DEPOSITO = wn.CD_DEPOSITO and fn.CD_FRETE = 4)")
                 ' The correlated subquery matches on NR_NOTA, SERIE and CD_DEPOSITO. A FRETE_NOTA
                 ' row with no matching WFAT_NOTA row gets TOTAL_NOTA set to NULL.
                 CnBanco.Execute("update frete_nota set DATA_HORA_FRETE = getdate(), " & vbNewLine &
@@ -434,8 +447,10 @@ Partial Public Class frm_Principal
             Sql = String.Empty
 
             If RsNTProgramasClient.RecordCount > 0 Then
+                RsNTProgramasClient.Close()
                 Return False
             Else
+                RsNTProgramasClient.Close()
                 Return True
             End If
 
@@ -482,7 +497,7 @@ Partial Public Class frm_Principal
     ''' </summary>
     Private Sub Carrega_Combo()
 
-        Dim XmlLeitor As XmlTextReader
+        Dim XmlLeitor As XmlTextReader = Nothing
 
         Try
 
@@ -516,6 +531,10 @@ Partial Public Class frm_Principal
 
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & System.Reflection.MethodBase.GetCurrentMethod().Name)
+        Finally
+            If XmlLeitor IsNot Nothing Then
+                XmlLeitor.Close()
+            End If
         End Try
 
     End Sub
