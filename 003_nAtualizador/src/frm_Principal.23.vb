@@ -107,7 +107,7 @@ Partial Public Class frm_Principal
                 End If
 
                 'Verifica chave de registro
-                Dim Chave As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\Controle_Comercial\nAutomacao\nAtualizador\", False)
+                Using Chave As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\Controle_Comercial\nAutomacao\nAtualizador\", False)
 
                 If Chave.GetValue("AcionaFTP") = 1 Then
 
@@ -129,6 +129,7 @@ Partial Public Class frm_Principal
                     End If
 
                 End If
+                End Using
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -159,6 +160,7 @@ Partial Public Class frm_Principal
 
 #Region "Rotinas"
     Private Sub Gera_NBS()
+        Dim MyStreamReader As StreamReader = Nothing
         Try
             'Passo 3
             Call Procedures.CnBanco.Execute("Select Distinct NBS from Servicos")
@@ -173,13 +175,14 @@ Partial Public Class frm_Principal
 
             Dim MyStream As Stream = System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream("nAtualizador.NBS_Servicos_Itens.txt")
             ' Both readers of this file must use UTF7 so the text matches the line count.
-            Dim MyStreamReader As StreamReader = New StreamReader(MyStream, System.Text.Encoding.UTF7)
+            MyStreamReader = New StreamReader(MyStream, System.Text.Encoding.UTF7)
             Dim inFile As String = MyStreamReader.ReadToEnd
 
             ' Line count for the progress maximum; "a" CR LF "b" CR LF "c" splits into 3. The
             ' stream is opened again below because this reader has already been read to the end.
             Dim LinCount As Long = inFile.Split(vbCr).Length
 
+            MyStreamReader.Close()
             MyStream = System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream("nAtualizador.NBS_Servicos_Itens.txt")
             MyStreamReader = New StreamReader(MyStream, System.Text.Encoding.UTF7)
             Dim linha As String = MyStreamReader.ReadLine
@@ -220,9 +223,12 @@ Partial Public Class frm_Principal
             lst_Atualizacao.SetSelected(lst_Atualizacao.Items.Count - 1, True)
 
             Erros = Erros & vbCrLf & "[" & System.Reflection.MethodBase.GetCurrentMethod().Name & "]: " & "Erro ao acessar o procedimento NBS."
+        Finally
+            If MyStreamReader IsNot Nothing Then MyStreamReader.Close()
         End Try
     End Sub
     Private Sub Set_IBPT_NCM()
+        Dim MyStreamReader As StreamReader = Nothing
         Try
             'Passo 1
             lbl_Informacao.Text = "Configurando NCM..."
@@ -235,11 +241,12 @@ Partial Public Class frm_Principal
             End If
 
             Dim MyStream As Stream = System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream("nAtualizador.SET_CST_CFOP_NCM_IBPT.txt")
-            Dim MyStreamReader As StreamReader = New StreamReader(MyStream)
+            MyStreamReader = New StreamReader(MyStream)
             Dim inFile As String = MyStreamReader.ReadToEnd
 
             Dim LinCount As Long = inFile.Split(vbCr).Length
 
+            MyStreamReader.Close()
             MyStream = System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream("nAtualizador.SET_CST_CFOP_NCM_IBPT.txt")
             MyStreamReader = New StreamReader(MyStream)
             Dim linha As String = MyStreamReader.ReadLine
@@ -298,6 +305,8 @@ Partial Public Class frm_Principal
             lst_Atualizacao.SetSelected(lst_Atualizacao.Items.Count - 1, True)
 
             Erros = Erros & vbCrLf & "[" & System.Reflection.MethodBase.GetCurrentMethod().Name & "]: " & "Erro ao acessar o procedimento IBPT."
+        Finally
+            If MyStreamReader IsNot Nothing Then MyStreamReader.Close()
         End Try
     End Sub
 #End Region
