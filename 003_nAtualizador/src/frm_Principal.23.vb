@@ -297,6 +297,8 @@ Partial Public Class frm_Principal
                     linha = MyStreamReader.ReadLine
                     bar_Progresso.Value = bar_Progresso.Value + 1
                 Loop
+
+                If RsItens.State = 1 Then RsItens.Close()
             End If
             MyStreamReader.Close()
             MyStreamReader = Nothing

@@ -40,6 +40,7 @@ Partial Public Class frm_Principal
             ' lines. Each ReadLine below adds one to Value, so this count must not fall below the
             ' number of lines read, or setting Value throws.
             Vl_Quantidade_Total = Str_Reg.Split(vbCr).Length
+            Pt_Arquivo.Close()
 
             ' The first reader has consumed the whole stream, so the resource is opened again to
             ' read it line by line from the start.
@@ -117,12 +118,20 @@ Partial Public Class frm_Principal
 
                 Loop
 
+                If Rst_Dados.State = ADODB.ObjectStateEnum.adStateOpen Then
+                    Rst_Dados.Close()
+                End If
+
             End If
 
             Pt_Arquivo.Close()
             Pt_Arquivo = Nothing
 
         Catch ex As Exception
+
+            If Pt_Arquivo IsNot Nothing Then
+                Pt_Arquivo.Close()
+            End If
 
             ' Selecting the last item scrolls the list so the error line is visible. The method
             ' name is kept in Erros.
@@ -429,9 +438,9 @@ Partial Public Class frm_Principal
                     Pt_Writer.WriteLine("<?xml version=""1.0"" encoding=""utf-8""?>")
                     Pt_Writer.WriteLine("<proxy>")
                     Pt_Writer.WriteLine("<configuracao>")
-                    Pt_Writer.WriteLine("<servidor>" & txt_Servidor.Text & "</servidor>")
-                    Pt_Writer.WriteLine("<porta>" & txt_Porta.Text & "</porta>")
-                    Pt_Writer.WriteLine("<usuario>" & txt_Usuario.Text & "</usuario>")
+                    Pt_Writer.WriteLine("<servidor>" & System.Security.SecurityElement.Escape(txt_Servidor.Text) & "</servidor>")
+                    Pt_Writer.WriteLine("<porta>" & System.Security.SecurityElement.Escape(txt_Porta.Text) & "</porta>")
+                    Pt_Writer.WriteLine("<usuario>" & System.Security.SecurityElement.Escape(txt_Usuario.Text) & "</usuario>")
                     ' The password goes through the same clsCrypto call in both branches, so new
                     ' and updated files store it in the same form.
                     Pt_Writer.WriteLine("<senha>" & pt_Crypto.clsCrypto(txt_Senha.Text, True) & "</senha>")
