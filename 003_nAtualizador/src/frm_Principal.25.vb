@@ -7,6 +7,9 @@ Partial Public Class frm_Principal
 
     Private Sub btn_Ultima_Versao_Atualizador_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Ultima_Versao_Atualizador.Click
 
+        Dim Estados As New Dictionary(Of Control, Boolean)
+        Dim Arquivo As FileStream = Nothing
+        Dim Resposta As WebResponse = Nothing
         Try
 
             ' Confirmando atualização imediata dos arquivos do Sistema
@@ -65,7 +68,6 @@ Partial Public Class frm_Principal
                 Else
                     Dim NomeArquivo As String = String.Empty
                     Dim CaminhoRede As String = ""
-                    Dim Resposta As WebResponse
                     Dim Fluxo_De_Resposta As Stream
                     Dim percwrt As Integer
                     Dim read As Integer
@@ -84,8 +86,12 @@ Partial Public Class frm_Principal
                     st_Status.Text = My.Resources.A_Menssagem_0022
                     Application.DoEvents()
 
+                    ' Desabilitando o botão durante o download, para que um novo clique não abra o mesmo arquivo
+                    Estados(btn_Ultima_Versao_Atualizador) = btn_Ultima_Versao_Atualizador.Enabled
+                    btn_Ultima_Versao_Atualizador.Enabled = False
+
                     ' Configurando a entrada e a saída do arquivo
-                    Dim Arquivo As FileStream = New FileStream(CaminhoRede, FileMode.Create, FileAccess.Write)
+                    Arquivo = New FileStream(CaminhoRede, FileMode.Create, FileAccess.Write)
 
                     ' Criando objeto de acesso a URL
                     Dim Requisicao As WebRequest = WebRequest.Create(URL & filename_atualizador_config)
@@ -117,7 +123,7 @@ Partial Public Class frm_Principal
                     lbl_Informacao.Text = My.Resources.A_Menssagem_0035
                     lbl_Total.Text = (Resposta.ContentLength / TamanhoLeitura).ToString("#,##0.00")
                     bar_Progresso.Value = 0
-                    bar_Progresso.Maximum = Resposta.ContentLength
+                    bar_Progresso.Maximum = CInt(Math.Max(Resposta.ContentLength, 0))
                     lst_Atualizacao.Items.Add(My.Resources.A_Menssagem_0023)
                     lst_Atualizacao.SetSelected(lst_Atualizacao.Items.Count - 1, True)
 
@@ -190,7 +196,10 @@ Partial Public Class frm_Principal
                     Exit Sub
                 End If
 
-                ' Alterando exibição dos botões dos próximos passos
+                ' Alterando exibição dos botões dos próximos passos (o estado de cada um volta se a atualização falhar)
+                For Each Controle As Control In New Control() {btn_Cancelar, btn_Avancar, btn_Voltar, btn_Proxy, btn_Configurar, btn_Ultima_Versao_Atualizador, btn_Ultima_Versao_Servidor_Aplicacao, cmb_Conexao, cmb_Origem, X_SomenteDB, X_Versao_Completa, X_BaseDados, X_Proxy, X_Suporte, X_Mivorio_Empresarial, X_Mivorio_Empresarial_Cereais, X_Mivorio_Empresarial_PDV, X_Mivorio_Empresarial_CTE, X_Servidor_Aplicacao, X_Relatorio_Grafico, X_Relatorio_Texto, X_Schemas_NFE, X_Schemas_CCe, X_Schemas_MDe, X_Schemas_NFSE, X_Schemas_CTE, X_Suporte_OnLine_CQS, X_Biblioteca}
+                    Estados(Controle) = Controle.Enabled
+                Next
                 btn_Cancelar.Enabled = False
                 btn_Avancar.Enabled = False
                 btn_Voltar.Enabled = False
@@ -260,6 +269,12 @@ Partial Public Class frm_Principal
             End If
 
         Catch ex As Exception
+            ' Fechando o arquivo e a resposta e devolvendo o estado dos controles quando a atualização falha
+            If Arquivo IsNot Nothing Then Arquivo.Close()
+            If Resposta IsNot Nothing Then Resposta.Close()
+            For Each Estado As KeyValuePair(Of Control, Boolean) In Estados
+                Estado.Key.Enabled = Estado.Value
+            Next
             Call Trata_Erros(ex.Message & vbCrLf & Reflection.MethodBase.GetCurrentMethod().Name)
         End Try
 

@@ -1,6 +1,7 @@
 Imports nAtualizador.Procedures
 Imports System.IO
 Imports System.Net
+Imports System.Collections.Generic
 
 Partial Public Class frm_Principal
     Inherits System.Windows.Forms.Form
@@ -8,8 +9,14 @@ Partial Public Class frm_Principal
 #Region "Ultima Atualizacao Servidor Aplicacao"
 
     Private Sub btn_Ultima_Versao_Servidor_Aplicacao_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Ultima_Versao_Servidor_Aplicacao.Click
+        Dim _Estados As New Dictionary(Of Control, Boolean)
         Try
             If MsgBox("Você realmente deseja atualizar para a última versão do Servidor de Aplicação?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, My.Application.Info.Title) = MsgBoxResult.No Then
+                Exit Sub
+            End If
+
+            If X_Rede_Local.Checked = False AndAlso X_Proxy.Checked AndAlso (Trim(txt_Servidor.Text) = "" Or Trim(txt_Porta.Text) = "" Or Not IsNumeric(txt_Porta.Text)) Then
+                MsgBox("Não foram informados parâmetros do Proxy", MsgBoxStyle.Critical, My.Application.Info.Title)
                 Exit Sub
             End If
 
@@ -25,6 +32,9 @@ Partial Public Class frm_Principal
 
             If X_Rede_Local.Checked = False Then
                 If My.Computer.Network.IsAvailable Then
+
+                    _Estados(btn_Ultima_Versao_Servidor_Aplicacao) = btn_Ultima_Versao_Servidor_Aplicacao.Enabled
+                    btn_Ultima_Versao_Servidor_Aplicacao.Enabled = False
 
                     Dim downloader As System.Net.WebClient = New WebClient
 
@@ -74,53 +84,63 @@ Partial Public Class frm_Principal
                         Application.DoEvents()
 
                         Dim _Arquivo As New FileStream(_Destino, FileMode.Create, FileAccess.Write)
-                        Dim _Requisicao As WebRequest = WebRequest.Create(URL & "nMivorioUpgrade.exe")
+                        Dim _Resposta As WebResponse = Nothing
+                        Try
+                            Dim _Requisicao As WebRequest = WebRequest.Create(URL & "nMivorioUpgrade.exe")
 
-                        If X_Proxy.Checked Then
-                            If Trim(txt_Servidor.Text) = "" Or Trim(txt_Porta.Text) = "" Or Not IsNumeric(txt_Porta.Text) Then
-                                MsgBox("Não foram informados parâmetros do Proxy", MsgBoxStyle.Critical, My.Application.Info.Title)
-                                Exit Sub
-                            Else
-                                Dim _Credentials As New NetworkCredential(txt_Usuario.Text, txt_Senha.Text, "")
-                                Dim _Proxy As New System.Net.WebProxy(txt_Servidor.Text, Convert.ToInt32(txt_Porta.Text))
-                                _Proxy.Credentials = _Credentials
-                                _Requisicao.Proxy = _Proxy
+                            If X_Proxy.Checked Then
+                                If Trim(txt_Servidor.Text) = "" Or Trim(txt_Porta.Text) = "" Or Not IsNumeric(txt_Porta.Text) Then
+                                    MsgBox("Não foram informados parâmetros do Proxy", MsgBoxStyle.Critical, My.Application.Info.Title)
+                                    Exit Sub
+                                Else
+                                    Dim _Credentials As New NetworkCredential(txt_Usuario.Text, txt_Senha.Text, "")
+                                    Dim _Proxy As New System.Net.WebProxy(txt_Servidor.Text, Convert.ToInt32(txt_Porta.Text))
+                                    _Proxy.Credentials = _Credentials
+                                    _Requisicao.Proxy = _Proxy
+                                End If
                             End If
-                        End If
 
-                        Dim _Resposta As WebResponse = _Requisicao.GetResponse()
+                            _Resposta = _Requisicao.GetResponse()
 
-                        st_Status.Text = ""
-                        lbl_Informacao.Text = ""
+                            st_Status.Text = ""
+                            lbl_Informacao.Text = ""
 
-                        lbl_Total.Text = (_Resposta.ContentLength / _KB).ToString("")
-                        bar_Progresso.Value = 0
-                        bar_Progresso.Maximum = CInt(_Resposta.ContentLength)
+                            lbl_Total.Text = (_Resposta.ContentLength / _KB).ToString("")
+                            bar_Progresso.Value = 0
+                            bar_Progresso.Maximum = CInt(Math.Max(_Resposta.ContentLength, 0))
 
-                        lst_Atualizacao.Items.Add("")
-                        lst_Atualizacao.SetSelected(lst_Atualizacao.Items.Count - 1, True)
+                            lst_Atualizacao.Items.Add("")
+                            lst_Atualizacao.SetSelected(lst_Atualizacao.Items.Count - 1, True)
 
-                        Dim _Stream As Stream = _Resposta.GetResponseStream()
+                            Dim _Stream As Stream = _Resposta.GetResponseStream()
 
-                        Do
-                            Application.DoEvents()
-                            _Lidos = _Stream.Read(_Buffer, 0, 256)
-                            _Arquivo.Write(_Buffer, 0, _Lidos)
-                            _Baixado = _Baixado + _Lidos
-                            If _Resposta.ContentLength < _Baixado Then
-                                lbl_Baixado.Text = (_Resposta.ContentLength / _KB).ToString("")
+                            Do
                                 Application.DoEvents()
-                            Else
-                                lbl_Baixado.Text = (_Baixado / _KB).ToString("")
-                                lbl_Percentual.Text = CStr(CInt(bar_Progresso.Value / bar_Progresso.Maximum * 100)) & ""
-                                bar_Progresso.Value = _Baixado
+                                _Lidos = _Stream.Read(_Buffer, 0, 256)
+                                _Arquivo.Write(_Buffer, 0, _Lidos)
+                                _Baixado = _Baixado + _Lidos
+                                If _Resposta.ContentLength < _Baixado Then
+                                    lbl_Baixado.Text = (_Resposta.ContentLength / _KB).ToString("")
+                                    Application.DoEvents()
+                                Else
+                                    lbl_Baixado.Text = (_Baixado / _KB).ToString("")
+                                    lbl_Percentual.Text = CStr(CInt(bar_Progresso.Value / bar_Progresso.Maximum * 100)) & ""
+                                    bar_Progresso.Value = _Baixado
+                                    Application.DoEvents()
+                                End If
                                 Application.DoEvents()
-                            End If
-                            Application.DoEvents()
-                        Loop Until _Lidos = 0
+                            Loop Until _Lidos = 0
 
-                        _Stream.Close()
-                        _Arquivo.Close()
+                            _Stream.Close()
+                        Catch
+                            _Arquivo.Close()
+                            File.Delete(_Destino)
+                            If File.Exists(Dir_nMivorio & "nMivorioView.exe") Then File.Move(Dir_nMivorio & "nMivorioView.exe", _Destino)
+                            Throw
+                        Finally
+                            _Arquivo.Close()
+                            If _Resposta IsNot Nothing Then _Resposta.Close()
+                        End Try
                     End If
 
                     lst_Atualizacao.Items.Add("Concluído")
@@ -147,6 +167,10 @@ Partial Public Class frm_Principal
                     Else
 
                         '=========================================================================================================
+
+                        For Each _Controle As Control In New Control() {btn_Cancelar, btn_Avancar, btn_Voltar, btn_Proxy, btn_Configurar, btn_Ultima_Versao_Atualizador, btn_Ultima_Versao_Servidor_Aplicacao, cmb_Conexao, cmb_Origem, X_SomenteDB, X_Versao_Completa, X_BaseDados, X_Proxy, X_Suporte, X_Mivorio_Empresarial, X_Mivorio_Empresarial_Cereais, X_Mivorio_Empresarial_PDV, X_Mivorio_Empresarial_CTE, X_Servidor_Aplicacao, X_Relatorio_Grafico, X_Relatorio_Texto, X_Schemas_NFE, X_Schemas_CCe, X_Schemas_MDe, X_Schemas_NFSE, X_Schemas_CTE, X_Suporte_OnLine_CQS, X_Biblioteca}
+                            _Estados(_Controle) = _Controle.Enabled
+                        Next
 
                         btn_Cancelar.Enabled = False
                         btn_Avancar.Enabled = False
@@ -218,6 +242,10 @@ Partial Public Class frm_Principal
 
         Catch a_Erro As System.Exception
             Trata_Erros(a_Erro.Message & vbCrLf + vbCrLf + "Rotina: " + Reflection.MethodInfo.GetCurrentMethod().Name)
+        Finally
+            For Each _Estado As KeyValuePair(Of Control, Boolean) In _Estados
+                _Estado.Key.Enabled = _Estado.Value
+            Next
         End Try
     End Sub
 
