@@ -90,6 +90,8 @@ Partial Public Class frm_Principal
 
             End If
 
+            rs_Excluir_FK_Mesma_Tabela.Close()
+
             Cursor.Current = Cursors.Default
 
         Catch ex As Exception
@@ -168,6 +170,8 @@ Partial Public Class frm_Principal
                 End While
 
             End If
+
+            rs_Excluir_FK_Mesma_Tabela.Close()
 
             Cursor.Current = Cursors.Default
 
