@@ -6,13 +6,14 @@ Partial Public Class frm_Principal
     ''' and the loop moves on, so one bad key does not stop the rest.
     ''' </summary>
     Private Sub Excluir_PK(ByVal Tabela As String, ByVal Filtro_IN As String)
+        Dim rs As ADODB.Recordset = Nothing
         Try
             Cursor.Current = Cursors.WaitCursor
             lbl_Informacao.Text = "Exclusão pela chave primária da tabela " & Tabela & ".."
             st_Status.Text = "Exclusão pela chave primária da tabela " & Tabela & ".."
             ' Lets the form repaint the label and status before the query blocks the UI thread.
             Application.DoEvents()
-            Dim rs As New ADODB.Recordset
+            rs = New ADODB.Recordset
             Dim Sql As String = ""
 
             Conectar()
@@ -56,15 +57,18 @@ Partial Public Class frm_Principal
             lst_Atualizacao.Items.Add("----> OCORREU ALGUM ERRO AO TENTAR REALIZAR A MANUTENÇÃO DA TABELA " & Reflection.MethodBase.GetCurrentMethod().Name & ".")
             lst_Atualizacao.SetSelected(lst_Atualizacao.Items.Count - 1, True)
             Erros += "----> " & Reflection.MethodBase.GetCurrentMethod().Name & ": " & ex.Message & vbNewLine
+        Finally
+            If rs IsNot Nothing AndAlso rs.State = ADODB.ObjectStateEnum.adStateOpen Then rs.Close()
         End Try
     End Sub
     Private Sub Excluir_FK(ByVal Tabela As String, ByVal Filtro_IN As String)
+        Dim rs As ADODB.Recordset = Nothing
         Try
             Cursor.Current = Cursors.WaitCursor
             lbl_Informacao.Text = "Exclusão pela chave estrangeira [IDX_UNIDADE] da tabela " & Tabela & ".."
             st_Status.Text = "Exclusão pela chave estrangeira [IDX_UNIDADE] da tabela " & Tabela & ".."
             Application.DoEvents()
-            Dim rs As New ADODB.Recordset
+            rs = New ADODB.Recordset
             Dim Sql As String = ""
 
             Conectar()
@@ -101,6 +105,8 @@ Partial Public Class frm_Principal
             lst_Atualizacao.Items.Add("----> OCORREU ALGUM ERRO AO TENTAR REALIZAR A MANUTENÇÃO DA TABELA " & Reflection.MethodBase.GetCurrentMethod().Name & ".")
             lst_Atualizacao.SetSelected(lst_Atualizacao.Items.Count - 1, True)
             Erros += "----> " & Reflection.MethodBase.GetCurrentMethod().Name & ": " & ex.Message & vbNewLine
+        Finally
+            If rs IsNot Nothing AndAlso rs.State = ADODB.ObjectStateEnum.adStateOpen Then rs.Close()
         End Try
     End Sub
 End Class
