@@ -21,8 +21,8 @@ Partial Public Class frm_Principal
     ''' </summary>
     Private Sub Compara_Tabelas()
 
+        Dim Qr As ADODB.Recordset = Nothing, Qr1 As ADODB.Recordset = Nothing
         Try
-            Dim Qr, Qr1 As ADODB.Recordset
             Dim strSql As String
             Dim Tabela As String
             Dim Tabela_Dif() As String
@@ -53,7 +53,7 @@ Partial Public Class frm_Principal
                 ' In LIKE, "_" matches any single character. '__Microsoft%' therefore excludes any
                 ' two characters followed by Microsoft, and 'trace_%' excludes "trace" followed by
                 ' at least one character.
-                strSql = "Select object_name(object_id) As [Name]" & vbNewLine &
+                strSql = "Select object_name(object_id) As [Name], type As TABLE_TYPE, schema_name(schema_id) As TABLE_SCHEMA" & vbNewLine &
                                  "from sys.objects" & vbNewLine &
                                  "where (type='U' OR type='S') AND object_name(object_id) NOT LIKE '__Microsoft%' AND object_name(object_id) NOT LIKE 'trace_%'" & vbNewLine &
                                  "Order by object_name(object_id)"
@@ -89,7 +89,7 @@ Partial Public Class frm_Principal
 
                             ' Apostrophes are doubled so a table name containing one cannot end
                             ' the SQL literal early.
-                            strSql = "select count(*) as Qtd_Reg from INFORMATION_SCHEMA.TABLES where TABLE_NAME = '" & Replace(Tabela, "'", "''") & "'"
+                            strSql = "select object_name(object_id) As [Name], type As TABLE_TYPE, schema_name(schema_id) As TABLE_SCHEMA from sys.objects where (type='U' OR type='S') AND object_name(object_id) = '" & Replace(Tabela, "'", "''") & "'"
 
                             .Open(strSql, , CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockReadOnly)
 
@@ -184,6 +184,9 @@ Partial Public Class frm_Principal
             System.Windows.Forms.Cursor.Current = Cursors.Default
 
         Catch ex As Exception
+            If Qr1 IsNot Nothing AndAlso Qr1.State = 1 Then Qr1.Close()
+            If Qr IsNot Nothing AndAlso Qr.State = 1 Then Qr.Close()
+            System.Windows.Forms.Cursor.Current = Cursors.Default
             ' Errors are not rethrown. The routine is named in the list, the last item is selected
             ' so it scrolls into view, and the message is appended to Erros for later review.
             lst_Atualizacao.Items.Add("Erro na Rotina: " & System.Reflection.MethodBase.GetCurrentMethod().Name & ".")
@@ -198,8 +201,8 @@ Partial Public Class frm_Principal
     ''' (CnBanco_Log). It collects the differences into Vetor_Tabela, then runs the log scripts.
     ''' </summary>
     Private Sub Compara_Tabelas_Log()
+        Dim Qr1 As ADODB.Recordset = Nothing, Qr As ADODB.Recordset = Nothing
         Try
-            Dim Qr1, Qr As ADODB.Recordset
             Dim strSql As String
             Dim Tabela As String
             Dim Tabela_Dif() As String
@@ -224,7 +227,7 @@ Partial Public Class frm_Principal
             Qr.CursorLocation = CursorLocationEnum.adUseClient
 
             With Qr1
-                strSql = "Select object_name(object_id) As [Name]" & vbNewLine &
+                strSql = "Select object_name(object_id) As [Name], type As TABLE_TYPE, schema_name(schema_id) As TABLE_SCHEMA" & vbNewLine &
                                      "from sys.objects" & vbNewLine &
                                      "where (type='U' OR type='S') AND object_name(object_id) NOT LIKE '__Microsoft%' AND object_name(object_id) NOT LIKE 'trace_%'" & vbNewLine &
                                      "Order by object_name(object_id)"
@@ -255,7 +258,7 @@ Partial Public Class frm_Principal
 
                             ' Apostrophes are doubled so a table name containing one cannot end
                             ' the SQL literal early.
-                            strSql = "select count(*) as Qtd_Reg from INFORMATION_SCHEMA.TABLES where TABLE_NAME = '" & Replace(Tabela, "'", "''") & "'"
+                            strSql = "select object_name(object_id) As [Name], type As TABLE_TYPE, schema_name(schema_id) As TABLE_SCHEMA from sys.objects where (type='U' OR type='S') AND object_name(object_id) = '" & Replace(Tabela, "'", "''") & "'"
                             .Open(strSql, , CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockReadOnly)
 
                             strSql = String.Empty
@@ -332,6 +335,9 @@ Partial Public Class frm_Principal
             System.Windows.Forms.Cursor.Current = Cursors.Default
 
         Catch ex As Exception
+            If Qr1 IsNot Nothing AndAlso Qr1.State = 1 Then Qr1.Close()
+            If Qr IsNot Nothing AndAlso Qr.State = 1 Then Qr.Close()
+            System.Windows.Forms.Cursor.Current = Cursors.Default
 
             lst_Atualizacao.Items.Add("Erro na Rotina: " & System.Reflection.MethodBase.GetCurrentMethod().Name & ".")
             lst_Atualizacao.SetSelected((lst_Atualizacao.Items.Count - 1), True)
