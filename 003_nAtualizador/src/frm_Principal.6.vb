@@ -140,6 +140,7 @@ Partial Public Class frm_Principal
                     comando = String.Empty
                     ' This runs only when the log database exists but has no tab_Log base table.
                     If .RecordCount <= 0 Then
+                        CnBanco_Log.Execute(Antes)
                         lbl_Informacao.Text = "Criando trigger do log"
                         st_Status.Text = "Criando trigger do log"
                         Application.DoEvents()
@@ -199,6 +200,7 @@ Partial Public Class frm_Principal
             Rs = Nothing
             Cursor = System.Windows.Forms.Cursors.Default
         Catch ex As Exception
+            Cursor = System.Windows.Forms.Cursors.Default
             ' Errors do not reach the caller. A short line is added to the list and selected so it
             ' is visible, and the details are added to Erros.
             lst_Atualizacao.Items.Add("Erro em: " & System.Reflection.MethodBase.GetCurrentMethod().Name & " - ver detalhes")
