@@ -4,10 +4,11 @@ Partial Public Class frm_Principal
     Inherits System.Windows.Forms.Form
 
     Sub Set_MD5()
+        Dim Rst_MD5 As Recordset = Nothing
         Try
             st_Status.Text = "Configura senha como MD5... "
             System.Windows.Forms.Application.DoEvents()
-            Dim Rst_MD5 As New Recordset
+            Rst_MD5 = New Recordset
             Dim StrSql As String = ""
             Dim strMD5 As String
             Dim strMD5_ValdaNix As String
@@ -19,13 +20,13 @@ Partial Public Class frm_Principal
                 .ActiveConnection = CnBanco
                 .CursorLocation = 3
                 'CursorType = adOpenDynamic, adOpenStatic, adOpenForwardOnly, adOpenUnspecified
-                StrSql = "SELECT TOP 1 Login, u_senha_md5, s_senha_md5 from Usuarios"
+                StrSql = "SELECT TOP 1 Login, u_senha_md5, s_senha_md5 from Usuarios WHERE LOGIN = 'ADM'"
                 ' CursorLocation 3 is a client-side cursor, which makes RecordCount reliable and
                 ' turns the cursor static whatever type is asked for here.
                 .Open(StrSql, , CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockReadOnly)
                 StrSql = String.Empty
-                ' Only the first returned row is compared, with no ordering, but every UPDATE
-                ' below targets the ADM login. A NULL hash counts as different and is overwritten.
+                ' Only the ADM row is read, and every UPDATE below targets the same
+                ' ADM login. A NULL hash counts as different and is overwritten.
                 If .RecordCount > 0 Then
                     If Not IsDBNull(.Fields("u_senha_md5").Value) Then
                         If strMD5 <> .Fields("u_senha_md5").Value Then
@@ -59,19 +60,21 @@ Partial Public Class frm_Principal
             End With
             st_Status.Text = String.Empty
         Catch ex As Exception
-            ' Errors are reported, not rethrown, so the updater carries on. The recordset stays
-            ' open on this path.
+            ' Errors are reported, not rethrown, so the updater carries on. The recordset is
+            ' closed on this path.
+            If Rst_MD5 IsNot Nothing AndAlso Rst_MD5.State = ObjectStateEnum.adStateOpen Then Rst_MD5.Close()
             Trata_Erros(ex.Message & " SUB: " & System.Reflection.MethodBase.GetCurrentMethod().Name)
         End Try
 
     End Sub
 
     Private Sub Verifica_Personalizacao_Modulos()
+        Dim rst As Recordset = Nothing
         Try
 
             st_Status.Text = "Personalizando os modulos a serem instalados."
             System.Windows.Forms.Application.DoEvents()
-            Dim rst As New Recordset
+            rst = New Recordset
             Dim StrSql = ""
             Dim Senha_Crypt As String
 
@@ -120,6 +123,8 @@ Partial Public Class frm_Principal
 
         Catch ex As Exception
             Trata_Erros(ex.Message & " SUB: " & System.Reflection.MethodBase.GetCurrentMethod().Name)
+        Finally
+            If rst IsNot Nothing AndAlso rst.State = ObjectStateEnum.adStateOpen Then rst.Close()
         End Try
     End Sub
 
