@@ -94,7 +94,7 @@ Public Class LctoCtbQE : Implements ILctoCtbQE
             End If
 
         Catch ex As Exception
-            Throw New Exception(ex.Message, ex.InnerException)
+            Throw New Exception(ex.Message, ex)
         End Try
 
         Return RetornoValidacao
@@ -129,7 +129,7 @@ Public Class LctoCtbQE : Implements ILctoCtbQE
             ' Frame 0 is where the exception was thrown. Its line number is 0 when no debug
             ' symbols are available.
             st = New StackTrace(ex, True)
-            Throw New Exception("Ocorreu um erro inesperado em " & MethodInfo.GetCurrentMethod().Module.ToString & "." & vbCrLf & "Ao executar o método: " & GetType(LctoCtbQE).Name & "." & MethodInfo.GetCurrentMethod().Name.ToString & " foi obtido o seguinte retorno: 'Ocorreu um erro ao tentar calcular o valor dos lançamentos.'" & " Linha: " & st.GetFrame(0).GetFileLineNumber().ToString, ex.InnerException)
+            Throw New Exception("Ocorreu um erro inesperado em " & MethodInfo.GetCurrentMethod().Module.ToString & "." & vbCrLf & "Ao executar o método: " & GetType(LctoCtbQE).Name & "." & MethodInfo.GetCurrentMethod().Name.ToString & " foi obtido o seguinte retorno: 'Ocorreu um erro ao tentar calcular o valor dos lançamentos.'" & " Linha: " & st.GetFrame(0).GetFileLineNumber().ToString, ex)
 
         End Try
 
@@ -183,7 +183,7 @@ Public Class LctoCtbQE : Implements ILctoCtbQE
         Catch ex As Exception
             Dim st As New StackTrace(True)
             st = New StackTrace(ex, True)
-            Throw New Exception("Ocorreu um erro inesperado em " & MethodInfo.GetCurrentMethod().Module.ToString & "." & vbCrLf & "Ao executar o método: " & GetType(LctoCtbQE).Name & "." & MethodInfo.GetCurrentMethod().Name.ToString & " foi obtido o seguinte retorno: '" & ex.Message & "'" & " Linha: " & st.GetFrame(0).GetFileLineNumber().ToString, ex.InnerException)
+            Throw New Exception("Ocorreu um erro inesperado em " & MethodInfo.GetCurrentMethod().Module.ToString & "." & vbCrLf & "Ao executar o método: " & GetType(LctoCtbQE).Name & "." & MethodInfo.GetCurrentMethod().Name.ToString & " foi obtido o seguinte retorno: '" & ex.Message & "'" & " Linha: " & st.GetFrame(0).GetFileLineNumber().ToString, ex)
         End Try
 
     End Sub
@@ -204,7 +204,7 @@ Public Class LctoCtbQE : Implements ILctoCtbQE
         Catch ex As Exception
             Dim st As New StackTrace(True)
             st = New StackTrace(ex, True)
-            Throw New Exception("Ocorreu um erro inesperado em " & MethodInfo.GetCurrentMethod().Module.ToString & "." & vbCrLf & "Ao executar o método: " & GetType(LctoCtbQE).Name & "." & MethodInfo.GetCurrentMethod().Name.ToString & " foi obtido o seguinte retorno: '" & ex.Message & "'" & " Linha: " & st.GetFrame(0).GetFileLineNumber().ToString, ex.InnerException)
+            Throw New Exception("Ocorreu um erro inesperado em " & MethodInfo.GetCurrentMethod().Module.ToString & "." & vbCrLf & "Ao executar o método: " & GetType(LctoCtbQE).Name & "." & MethodInfo.GetCurrentMethod().Name.ToString & " foi obtido o seguinte retorno: '" & ex.Message & "'" & " Linha: " & st.GetFrame(0).GetFileLineNumber().ToString, ex)
         End Try
     End Sub
 
@@ -229,7 +229,7 @@ Public Class LctoCtbQE : Implements ILctoCtbQE
             End Select
         Catch ex As Exception
             st = New StackTrace(ex, True)
-            Throw New Exception("Ocorreu um erro inesperado em " & MethodInfo.GetCurrentMethod().Module.ToString & "." & vbCrLf & "Ao executar o método: " & GetType(LctoCtbQE).Name & "." & MethodInfo.GetCurrentMethod().Name.ToString & " foi obtido o seguinte retorno: 'Ocorreu um erro ao tentar remover o Lançamento: " & Lancamento.Cd_Lancamento & "' " & ex.Message & " Linha: " & st.GetFrame(0).GetFileLineNumber().ToString, ex.InnerException)
+            Throw New Exception("Ocorreu um erro inesperado em " & MethodInfo.GetCurrentMethod().Module.ToString & "." & vbCrLf & "Ao executar o método: " & GetType(LctoCtbQE).Name & "." & MethodInfo.GetCurrentMethod().Name.ToString & " foi obtido o seguinte retorno: 'Ocorreu um erro ao tentar remover o Lançamento: " & Lancamento.Cd_Lancamento & "' " & ex.Message & " Linha: " & st.GetFrame(0).GetFileLineNumber().ToString, ex)
         End Try
     End Sub
 
@@ -261,7 +261,7 @@ Public Class LctoCtbQE : Implements ILctoCtbQE
         Catch ex As Exception
 
             st = New StackTrace(ex, True)
-            Throw New Exception("Ocorreu um erro inesperado em " & MethodInfo.GetCurrentMethod().Module.ToString & "." & vbCrLf & "Ao executar o método: " & GetType(LctoCtbQE).Name & "." & MethodInfo.GetCurrentMethod().Name.ToString & " foi obtido o seguinte retorno: 'Ocorreu um erro ao tentar remover os" & If(String.IsNullOrEmpty(Tl), " lancamentos. ", " " & Tl) & ex.Message & "' Linha: " & st.GetFrame(0).GetFileLineNumber.ToString, ex.InnerException)
+            Throw New Exception("Ocorreu um erro inesperado em " & MethodInfo.GetCurrentMethod().Module.ToString & "." & vbCrLf & "Ao executar o método: " & GetType(LctoCtbQE).Name & "." & MethodInfo.GetCurrentMethod().Name.ToString & " foi obtido o seguinte retorno: 'Ocorreu um erro ao tentar remover os" & If(String.IsNullOrEmpty(Tl), " lancamentos. ", " " & Tl) & ex.Message & "' Linha: " & st.GetFrame(0).GetFileLineNumber.ToString, ex)
 
         End Try
     End Sub
