@@ -244,19 +244,20 @@ Public Class LctoCtbQE : Implements ILctoCtbQE
             If IsNothing(ListaDeLancamentos) OrElse ListaDeLancamentos.Count <= 0 Then : Throw New Exception("Não Existem Lançamentos.") : End If
             Tl = Tl.GetDescription(ListaDeLancamentos.FirstOrDefault.TipoLancamento)
 
-            ' Only the first entry's type matters: the whole Creditos or Debitos list is
-            ' replaced by a new empty one, whatever entries were passed. Dobrado or Indefinido
-            ' leaves every list untouched.
-            Select Case ListaDeLancamentos.FirstOrDefault.TipoLancamento
-                Case TipoDeLancamento.Credito
-                    ' Swapping in a new list, unlike Clear, leaves any outside reference to
-                    ' the old list with its entries.
-                    Me.Creditos = Nothing
-                    Me.Creditos = New List(Of ILancamentoCtbQE)
-                Case TipoDeLancamento.Debito
-                    Me.Debitos = Nothing
-                    Me.Debitos = New List(Of ILancamentoCtbQE)
-            End Select
+            ' Each entry passed is removed from the list for its own type. Indefinido
+            ' entries leave every list untouched.
+            For Each Lcto As ILancamentoCtbQE In ListaDeLancamentos.ToList()
+                Select Case Lcto.TipoLancamento
+                    Case TipoDeLancamento.Dobrado
+                        Me.Dobrados.Remove(Lcto)
+                    Case TipoDeLancamento.Credito
+                        ' The lists are changed in place, so any outside reference to
+                        ' them sees the removal too.
+                        Me.Creditos.Remove(Lcto)
+                    Case TipoDeLancamento.Debito
+                        Me.Debitos.Remove(Lcto)
+                End Select
+            Next
 
         Catch ex As Exception
 

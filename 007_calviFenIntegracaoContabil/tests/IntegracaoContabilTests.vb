@@ -34,12 +34,13 @@ Public Class IntegracaoContabilTests
 
         Dim credito = Lancamento(Of CreditoCtbQE)(5D)
         lote.AdicionarLancamento(credito)
-        lote.AdicionarLancamento(Lancamento(Of DebitoCtbQE)(5D))
+        Dim debito = Lancamento(Of DebitoCtbQE)(5D)
+        lote.AdicionarLancamento(debito)
         lote.RemoverLancamento(credito)
         Assert.Empty(lote.Creditos)
         Assert.Equal(-5D, lote.TotalDiferenca)
 
-        lote.RemoverTodosLancamentos(New List(Of ILancamentoCtbQE) From {Lancamento(Of DebitoCtbQE)(1D)})
+        lote.RemoverTodosLancamentos(New List(Of ILancamentoCtbQE) From {debito})
         Assert.Empty(lote.Debitos)
         Assert.Throws(Of Exception)(Sub() lote.RemoverTodosLancamentos(New List(Of ILancamentoCtbQE)))
     End Sub
