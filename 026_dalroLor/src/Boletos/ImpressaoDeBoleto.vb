@@ -40,7 +40,7 @@ Namespace Boletos
             ' without it each would call the other endlessly.
             If Not _Novo = value Then
                 _Novo = value
-                ReImpressao = False
+                If value Then ReImpressao = False
             End If
         End Set
     End Property
@@ -50,10 +50,10 @@ Namespace Boletos
             Return _ReImpressao
         End Get
         Set(value As Boolean)
-            ' Same guard as in Novo; changing ReImpressao clears Novo.
+            ' Same guard as in Novo; setting ReImpressao to True clears Novo.
             If Not _ReImpressao = value Then
                 _ReImpressao = value
-                Novo = False
+                If value Then Novo = False
             End If
         End Set
     End Property
@@ -260,10 +260,9 @@ Namespace Boletos
                 If Ret_Boleto < 0 Then
                     Call Transacao_Cancelar(Formulario)
                     MsgBox("ATENÇÃO..." & vbNewLine & "Ocorreu um Inconsistência na Geração do Boleto!" & vbNewLine & "Por Favor Tente Novamente.", vbExclamation + vbOKOnly, My.Application.Info.Title)
-                    ' Exit Function returns the function's unset result, 0, not Ret_Boleto. It
-                    ' also skips the provider messages gathered for earlier instalments. Those
-                    ' instalments stay committed.
-                    Exit Function
+                    ' Returns the failure to the caller. It also skips the provider messages
+                    ' gathered for earlier instalments. Those instalments stay committed.
+                    Return Ret_Boleto
                 Else
                     If Not Transacao_Finalizar(Formulario) Then
                         Return Ret_Boleto
@@ -365,7 +364,7 @@ Namespace Boletos
     Public Function ProcessarBoletos(Formulario As Form, Arquivos_Conexao As jalneMex.Conexao, Optional utilizaPagarme As Boolean = False) As Long
         Try
 
-            ExecutarImpressaoColetiva(Formulario, Arquivos_Conexao, utilizaPagarme)
+            Return ExecutarImpressaoColetiva(Formulario, Arquivos_Conexao, utilizaPagarme)
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Classe: " & GetType(ImpressaoDeBoleto).Name & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name & " - " & If(ex.InnerException IsNot Nothing, ex.InnerException.ToString, ""), "", Nothing)
         End Try
