@@ -123,6 +123,7 @@ Namespace Boletos.Modelo
             X_Geranossonumero = Item.X_Geranossonumero
             Nr_Boleto = Item.Nr_Boleto
             Nr_Nosso_Numero_INI = Item.Nr_Nosso_Numero_INI
+            Nr_Byte_Nosso_Numero = Item.Nr_Byte_Nosso_Numero
             Nr_Remessa = Item.Nr_Remessa
             Ds_Protestar = Item.Ds_Protestar
             Nr_Dias_Protesto = Item.Nr_Dias_Protesto
@@ -229,6 +230,7 @@ Namespace Boletos.Modelo
                         ' The property is a Long, so larger initial numbers than the Integer
                         ' fields allow are read without overflow.
                         Convenio.Nr_Nosso_Numero_INI = If(Not IsDBNull(rsAux.Fields("NR_NOSSO_NUMERO_INI").Value), rsAux.Fields("NR_NOSSO_NUMERO_INI").Value, 0)
+                        Convenio.Nr_Byte_Nosso_Numero = If(Not IsDBNull(rsAux.Fields("NR_BYTE_NOSSO_NUMERO").Value), rsAux.Fields("NR_BYTE_NOSSO_NUMERO").Value, 0)
                         Convenio.Nr_Remessa = If(Not IsDBNull(rsAux.Fields("NR_REMESSA").Value), rsAux.Fields("NR_REMESSA").Value, 0)
                         Convenio.Ds_Protestar = If(Not IsDBNull(rsAux.Fields("DS_PROTESTAR").Value), rsAux.Fields("DS_PROTESTAR").Value, "")
                         Convenio.Nr_Dias_Protesto = If(Not IsDBNull(rsAux.Fields("NR_DIAS_PROTESTO").Value), rsAux.Fields("NR_DIAS_PROTESTO").Value, 0)
