@@ -418,6 +418,7 @@ Public Class frm_Clientes_Limite_Credito
 				' view mode.
 				If .RecordCount <= 0 Then
 					Controla_Botoes(4)
+					Loading_Fim(False)
 					Exit Sub
 				Else
 					' Each field is copied only when it holds a number or date, so a NULL column
@@ -660,7 +661,7 @@ Public Class frm_Clientes_Limite_Credito
 				.ActiveConnection = ConexaoBd.CnBanco
 				.CursorLocation = CursorLocationEnum.adUseClient
 
-				StrSql = "SELECT * FROM DBO.TBL_ENTIDADES_LIMITE_CREDITO WHERE (CD_ENTIDADE = " & Val(ed_Entidade.Text) & ")"
+				StrSql = "SELECT * FROM DBO.TBL_ENTIDADES_LIMITE_CREDITO WHERE (CD_ENTIDADE = " & Val(ed_Entidade.Text) & ") ORDER BY CD_ITEM"
 				Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Name, 0, TbRegistro, StrSql)
 
 				StrSql = ""
@@ -791,9 +792,10 @@ Public Class frm_Clientes_Limite_Credito
 			Select Case frm_Nome
 				Case "CHAMOU_CADASTRO"
 					' When opened from the client record with an item chosen, Localizar loads the
-					' header and totals itself. The header alignment and maximize below are then
+					' header and totals itself. The maximize below is then
 					' skipped.
 					If Codigo_Pesquisado > 0 Then
+						Alinha_Header()
 						Localizar()
 						Exit Sub
 					End If
