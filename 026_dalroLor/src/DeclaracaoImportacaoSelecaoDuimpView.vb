@@ -170,7 +170,7 @@ Public Class DeclaracaoImportacaoSelecaoDuimpView
             If Trim(txtDataFinal.Text) <> "" Then
                 If Format_Data(txtDataFinal, txtDataFinal.Text) Then
                     If Trim(txtDataInicial.Text) = "" Then
-                        txtDataFinal.Text = txtDataFinal.Text
+                        txtDataInicial.Text = txtDataFinal.Text
                     End If
                     If CDate(txtDataFinal.Text) < CDate(txtDataInicial.Text) Then
                         Call Provider_Erro(frm_Principal.ErrorProvider, txtDataFinal, "A Data Final deve ser Maior que a Data Inicial.", ErrorIconAlignment.MiddleLeft)
@@ -238,9 +238,9 @@ Public Class DeclaracaoImportacaoSelecaoDuimpView
     Private Function ValidarImportarDados() As Boolean
         Dim confirmar As Boolean
 
-        ' The warning looks at every row, not only the ticked ones.
-        Dim duimsImportadas = dgvPesquisa.Rows.Cast(Of DataGridViewRow)().
-            Any(Function(row) Convert.ToBoolean(row.Cells("Importada").Value))
+        ' The warning looks only at the ticked rows.
+        Dim duimsImportadas = listaDeclaracaoUnicaImportacao.
+            Any(Function(x) x.Importar AndAlso x.Importada)
 
         If duimsImportadas Then
             confirmar = MessageBox.Show($"A DUIMP selecionada já foi importada. {vbNewLine}Deseja continuar?", "Atenção", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes
@@ -259,7 +259,7 @@ Public Class DeclaracaoImportacaoSelecaoDuimpView
 
                 ' radioBtnConsultaLote is hidden in the designer, so only the single search can be
                 ' reached from the screen.
-                _consultaDuinmpServico.BuscarDuimpPorPeriodo(txtDataFinal.Text, txtDataFinal.Text, txtCpfCnpj.Text)
+                _consultaDuinmpServico.BuscarDuimpPorPeriodo(txtDataInicial.Text, txtDataFinal.Text, txtCpfCnpj.Text)
 
             Else
 
