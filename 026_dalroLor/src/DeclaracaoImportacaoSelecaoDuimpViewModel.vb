@@ -162,19 +162,24 @@ Public Class DeclaracaoImportacaoSelecaoDuimpViewModel
 
     Public Function ObterEntidade(ByVal dsEntidade As String, Optional ByVal isFornecedor As Boolean = True) As Integer
         Dim rsConsulta As Recordset = New Recordset()
-        rsConsulta = GetRecordset($"SELECT CD_ENTIDADE FROM TBL_ENTIDADES WHERE DS_ENTIDADE like '{If(dsEntidade, "").Replace("'", "''")}'", True)
-        If rsConsulta.RecordCount > 0 Then
-            If isFornecedor Then
-                CnBanco.Execute($"UPDATE TBL_ENTIDADES SET X_FORNECEDOR = 1 WHERE CD_ENTIDADE = {rsConsulta.Fields("CD_ENTIDADE").Value}")
+        Try
+            rsConsulta = GetRecordset($"SELECT CD_ENTIDADE FROM TBL_ENTIDADES WHERE DS_ENTIDADE like '{If(dsEntidade, "").Replace("'", "''")}'", True)
+            If rsConsulta.RecordCount > 0 Then
+                If isFornecedor Then
+                    CnBanco.Execute($"UPDATE TBL_ENTIDADES SET X_FORNECEDOR = 1 WHERE CD_ENTIDADE = {rsConsulta.Fields("CD_ENTIDADE").Value}")
+                Else
+                    CnBanco.Execute($"UPDATE TBL_ENTIDADES SET X_TRANSPORTADOR = 1 WHERE CD_ENTIDADE = {rsConsulta.Fields("CD_ENTIDADE").Value}")
+                End If
+                Return $"{rsConsulta.Fields("CD_ENTIDADE").Value}"
             Else
-                CnBanco.Execute($"UPDATE TBL_ENTIDADES SET X_TRANSPORTADOR = 1 WHERE CD_ENTIDADE = {rsConsulta.Fields("CD_ENTIDADE").Value}")
+                rsConsulta.Close()
+                rsConsulta = Nothing
+                Return 0
             End If
-            Return $"{rsConsulta.Fields("CD_ENTIDADE").Value}"
-        Else
-            rsConsulta.Close()
+        Finally
+            If rsConsulta IsNot Nothing AndAlso rsConsulta.State > 0 Then rsConsulta.Close()
             rsConsulta = Nothing
-            Return 0
-        End If
+        End Try
     End Function
 
     Public Function CriarEntidade(ByVal fornecedor As Fornecedor, ByVal cdCidade As Integer, Optional ByVal isFornecedor As Boolean = True) As Integer
@@ -234,7 +239,7 @@ Public Class DeclaracaoImportacaoSelecaoDuimpViewModel
     Public Function ObterProduto(ByVal dsProduto As String) As Integer
         Dim rsConsulta As Recordset = New Recordset()
         Try
-            rsConsulta = GetRecordset($"SELECT CD_MATERIAL FROM TBL_MATERIAIS_FORNECEDOR WHERE DS_NOME_PRODUTO_FORNECEDOR like '{dsProduto.Substring(0, System.Math.Min(250, dsProduto.Length)).Replace("'", "''")}'", True)
+            rsConsulta = GetRecordset($"SELECT CD_MATERIAL FROM TBL_MATERIAIS_FORNECEDOR WHERE DS_NOME_PRODUTO_FORNECEDOR like '{dsProduto.Substring(0, System.Math.Min(250, dsProduto.Length)).Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]").Replace("'", "''")}'", True)
             If rsConsulta.RecordCount > 0 Then Return $"{rsConsulta.Fields("CD_MATERIAL").Value}"
             Return Nothing
         Catch ex As Exception
