@@ -244,7 +244,9 @@ Partial Public Class DeclaracaoImportacaoView
                 End If
                 If Not btnEditar.Enabled Then
                     If MsgBox("Salvar Registro?", vbYesNo + vbQuestion, My.Application.Info.Title) = vbYes Then
-                        Gravar(0)
+                        If Not Gravar(0) Then
+                            Exit Sub
+                        End If
                     End If
                 End If
             End If
@@ -529,6 +531,8 @@ Partial Public Class DeclaracaoImportacaoView
 
         Catch Ex As Exception
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
+        Finally
+            Loading_Fim(False)
         End Try
     End Sub
 
