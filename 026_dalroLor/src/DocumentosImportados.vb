@@ -511,35 +511,37 @@ Public Class Email
                                   ByVal copiaoculta As String, ByVal comcopia As String,
                                   ByVal assunto As String, ByVal mensagem As String,
                                   ByVal servidorSMTP As String)
-        Dim email As New Net.Mail.MailMessage()
-        ' MailAddress throws for Nothing, empty or malformed addresses, so remetente and
-        ' destinantario must be valid before the call.
-        email.From = New Net.Mail.MailAddress(remetente)
-        email.To.Add(New Net.Mail.MailAddress(destinantario))
+        Using email As New Net.Mail.MailMessage()
+            ' MailAddress throws for Nothing, empty or malformed addresses, so remetente and
+            ' destinantario must be valid before the call.
+            email.From = New Net.Mail.MailAddress(remetente)
+            email.To.Add(New Net.Mail.MailAddress(destinantario))
 
-        ' Nothing or "" skips the BCC. VB compares Nothing as an empty string, so evaluating
-        ' both sides of And does not throw.
-        If copiaoculta IsNot Nothing And copiaoculta <> String.Empty Then
-            email.Bcc.Add(New Net.Mail.MailAddress(copiaoculta))
-        End If
+            ' Nothing or "" skips the BCC. VB compares Nothing as an empty string, so evaluating
+            ' both sides of And does not throw.
+            If copiaoculta IsNot Nothing And copiaoculta <> String.Empty Then
+                email.Bcc.Add(New Net.Mail.MailAddress(copiaoculta))
+            End If
 
-        If comcopia IsNot Nothing And comcopia <> String.Empty Then
-            email.CC.Add(New Net.Mail.MailAddress(comcopia))
-        End If
+            If comcopia IsNot Nothing And comcopia <> String.Empty Then
+                email.CC.Add(New Net.Mail.MailAddress(comcopia))
+            End If
 
-        email.Subject = assunto
-        email.Body = mensagem
+            email.Subject = assunto
+            email.Body = mensagem
 
-        ' The body is sent as HTML, so plain line breaks in mensagem will not show unless they
-        ' are written as markup.
-        email.IsBodyHtml = True
-        email.Priority = System.Net.Mail.MailPriority.Normal
+            ' The body is sent as HTML, so plain line breaks in mensagem will not show unless they
+            ' are written as markup.
+            email.IsBodyHtml = True
+            email.Priority = System.Net.Mail.MailPriority.Normal
 
-        ' The SmtpClient uses its own defaults for port, SSL and credentials. Send blocks
-        ' until the server answers, and an SmtpException reaches the caller because nothing is
-        ' caught here.
-        Dim smtp As New Net.Mail.SmtpClient(servidorSMTP)
-        smtp.Send(email)
+            ' The SmtpClient uses its own defaults for port, SSL and credentials. Send blocks
+            ' until the server answers, and an SmtpException reaches the caller because nothing is
+            ' caught here.
+            Using smtp As New Net.Mail.SmtpClient(servidorSMTP)
+                smtp.Send(email)
+            End Using
+        End Using
     End Sub
     Public Sub criarMailCobranca()
 
