@@ -8,9 +8,9 @@ Partial Public Class frm_Auditoria_MFD
         ' definindo as variáveis que serão usadas no processo
         ' esta rotina não exclui, não altera nada da PDV, esta função será feita pela validação de cancelamento da PDV
         ' esta função apenas cancela o estoque da PDV
+        Dim TbPdvV2 As Recordset = Nothing
         Try
             Dim Sql As String = ""
-            Dim TbPdvV2 As Recordset
             Dim TbPdvItensV2 As Recordset
             Dim stb As String
             Dim Sp_Lotes As String
@@ -103,6 +103,9 @@ Partial Public Class frm_Auditoria_MFD
             TbPdvV2 = Nothing
             TbPdvItensV2 = Nothing
         Catch ex As Exception
+            If TbPdvV2 IsNot Nothing AndAlso TbPdvV2.State = 1 Then
+                TbPdvV2.Close()
+            End If
             ' gravando o log de erros do aplicativo
             Trata_Erros(ex.Message & vbNewLine & _
                         "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
@@ -234,7 +237,9 @@ Partial Public Class frm_Auditoria_MFD
                     TbRegistroCat.MoveNext()
                 Loop
             End If
-            TbPdvItensV2.Close()
+            If TbPdvItensV2.State = 1 Then
+                TbPdvItensV2.Close()
+            End If
             TbPdvItensV2 = Nothing
 
             TbRegistroCat.Close()
