@@ -1009,8 +1009,14 @@ Public Class frm_Notas_Faturamento_Conferencia_Entrega
 
                             Dim X_Seek As Boolean = False
 
+                            ' A material on several lines fills them in order: the scan goes to the first of its
+                            ' lines still short of its quantity, or to the first of them once all are full.
+                            Dim Cd_Material = !CD_MATERIAL.Value
+                            Dim Linhas_Material = dgv_Produtos.Rows.Cast(Of DataGridViewRow)().Where(Function(Linha) Linha.Cells("CD_MATERIAL").Value = Cd_Material).ToList()
+                            Dim Linha_Conferida = If(Linhas_Material.FirstOrDefault(Function(Linha) Linha.Cells("NR_QUANTIDADE_COLETOR").Value < Linha.Cells("NR_QUANTIDADE").Value), Linhas_Material.FirstOrDefault())
+
                             For X_Cont As Long = 0 To dgv_Produtos.RowCount - 1
-                                If dgv_Produtos.Rows(X_Cont).Cells("CD_MATERIAL").Value = (!CD_MATERIAL.Value) Then
+                                If dgv_Produtos.Rows(X_Cont) Is Linha_Conferida Then
                                     X_Seek = True
 
                                     lbl_NrQuantidade.Text = 1
@@ -1029,6 +1035,7 @@ Public Class frm_Notas_Faturamento_Conferencia_Entrega
                                         If txt_Produto.Enabled = True Then
                                             txt_Produto.Focus()
                                         End If
+                                        .Close()
                                         Exit Sub
                                     End If
 
@@ -1037,6 +1044,7 @@ Public Class frm_Notas_Faturamento_Conferencia_Entrega
                                         If txt_Produto.Enabled = True Then
                                             txt_Produto.Focus()
                                         End If
+                                        .Close()
                                         Exit Sub
                                     End If
 
@@ -1062,6 +1070,8 @@ Public Class frm_Notas_Faturamento_Conferencia_Entrega
                                                         Codigo_Usuario,
                                                         dgv_Produtos.Rows(X_Cont).Cells("CD_ITEM").Value)
                                     CnBanco.Execute(Sql)
+
+                                    Exit For
                                 End If
                             Next X_Cont
 
@@ -1113,7 +1123,7 @@ Public Class frm_Notas_Faturamento_Conferencia_Entrega
     End Sub
 
     Private Sub dgv_Produtos_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgv_Produtos.CellContentClick
-        If dgv_Produtos.Columns(e.ColumnIndex).Name = "BTN_LIMPAR_QTDC" Then
+        If e.RowIndex >= 0 AndAlso dgv_Produtos.Columns(e.ColumnIndex).Name = "BTN_LIMPAR_QTDC" Then
             Dim X_CD_ID_ITEM As Long = 0
             If IsNumeric(dgv_Produtos.Rows(e.RowIndex).Cells("CD_ID_ITEM").Value) Then
                 X_CD_ID_ITEM = dgv_Produtos.Rows(e.RowIndex).Cells("CD_ID_ITEM").Value
@@ -1125,7 +1135,7 @@ Public Class frm_Notas_Faturamento_Conferencia_Entrega
                 Cmd_Limpar.Parameters.Append(Cmd_Limpar.CreateParameter("NR_DOCUMENTO", ADODB.DataTypeEnum.adVarChar, ADODB.ParameterDirectionEnum.adParamInput, Math.Max(1, Len(Me.txt_NrDocumento.Text)), Me.txt_NrDocumento.Text))
                 Cmd_Limpar.Execute()
 
-                CnBanco.Execute("UPDATE DBO.TMP_NOTAS_FATURAMENTO_ITENS_CONTROLE_ENTREGA SET NR_QUANTIDADE_COLETOR = 0 WHERE CD_ID_ITEM = " & X_CD_ID_ITEM & " AND CD_USUARIO = " & Codigo_Usuario)
+                CnBanco.Execute("UPDATE DBO.TMP_NOTAS_FATURAMENTO_ITENS_CONTROLE_ENTREGA SET NR_QUANTIDADE_COLETOR = 0, NR_QUANTIDADE_DIFERENCA = NR_QUANTIDADE WHERE CD_ID_ITEM = " & X_CD_ID_ITEM & " AND CD_USUARIO = " & Codigo_Usuario)
 
                 X_CD_ID_ITEM = 0
             End If
@@ -1176,40 +1186,43 @@ Public Class frm_Notas_Faturamento_Conferencia_Entrega
 
             Dim X_StreamReader As System.IO.StreamReader
             X_StreamReader = System.IO.File.OpenText(Ds_Arquivo)
+            Try
 
-            Dim X_CodBarra As String = ""
-            Dim X_Qtde As String = ""
+                Dim X_CodBarra As String = ""
+                Dim X_Qtde As String = ""
 
-            Dim X_ReadLine As String
-            X_ReadLine = X_StreamReader.ReadLine()
-
-            Dim e As New System.ComponentModel.CancelEventArgs
-
-            Do While X_ReadLine IsNot Nothing
-                If X_ReadLine.Contains(",") Then
-                    Dim X_Replace() As String
-
-                    X_Replace = Split(X_ReadLine, ",")
-
-                    X_CodBarra = X_Replace(0)
-                    X_Qtde = X_Replace(1)
-                    X_Qtde = CDbl(Replace(X_Qtde, ".", ","))
-                Else
-                    X_Qtde = Replace(Mid(X_ReadLine, 1, 4), " ", "")
-
-                    X_CodBarra = Mid(X_ReadLine, 5, 13)
-                End If
-
-                For i As Long = 0 To X_Qtde - 1
-                    Me.txt_Produto.Text = X_CodBarra
-                    Call txt_Produto_Validating(Me, e)
-                Next i
-
-                txt_DescCampo = ""
+                Dim X_ReadLine As String
                 X_ReadLine = X_StreamReader.ReadLine()
-            Loop
 
-            X_StreamReader.Close()
+                Dim e As New System.ComponentModel.CancelEventArgs
+
+                Do While X_ReadLine IsNot Nothing
+                    If X_ReadLine.Contains(",") Then
+                        Dim X_Replace() As String
+
+                        X_Replace = Split(X_ReadLine, ",")
+
+                        X_CodBarra = X_Replace(0)
+                        X_Qtde = X_Replace(1)
+                        X_Qtde = CDbl(Replace(X_Qtde, ".", ","))
+                    Else
+                        X_Qtde = Replace(Mid(X_ReadLine, 1, 4), " ", "")
+
+                        X_CodBarra = Mid(X_ReadLine, 5, 13)
+                    End If
+
+                    For i As Long = 0 To X_Qtde - 1
+                        Me.txt_Produto.Text = X_CodBarra
+                        Call txt_Produto_Validating(Me, e)
+                    Next i
+
+                    txt_DescCampo = ""
+                    X_ReadLine = X_StreamReader.ReadLine()
+                Loop
+
+            Finally
+                X_StreamReader.Close()
+            End Try
 
             If Me.tv_Inconsistencias.Nodes.Count <= 0 Then
                 Me.pn_Inconsistencias.Visible = False
