@@ -198,7 +198,7 @@ Partial Public Class frm_Pedidos_Rapido
 
     Private Function ObterValorUnitarioSt(Optional ByVal cdProduto As Integer = 0) As Decimal
         Dim valorUnitarioSt As New ValorUnitarioSt()
-        valorUnitarioSt.callObterValorUnitarioStPedido.Invoke(txt_Codigo.Text, txt_Produto.Text)
+        Return valorUnitarioSt.callObterValorUnitarioStPedido.Invoke(txt_Codigo.Text, txt_Produto.Text)
     End Function
 
     Private Sub AtualizarValorUnitarioSt()
@@ -304,7 +304,7 @@ Partial Public Class frm_Pedidos_Rapido
 
         Dim _retornoValidacao As New RetornoValidacaoFormaPagamento With {
                 .Lancamento = _lancamento,
-                .OrigemPagamento = OrigemPagamento.FaturaPagamento,
+                .OrigemPagamento = OrigemPagamento.Pedido,
                 .CodigoUsuarioLogado = Variaveis.Codigo_Usuario,
                 .Operacao = Enumeradores.OperacaoLancamento.Inclusao
         }
