@@ -260,19 +260,22 @@ Partial Public Class frm_Principal
                 ' own copy.
                 Sql = String.Empty
 
-                ' If no customization row exists, both values stay empty. If several rows match,
-                ' only the first is read.
-                If .RecordCount > 0 Then
-                    ' The stored code is decrypted and only its last three characters are kept.
-                    ' For example, "000457" gives "457", and a result shorter than three
-                    ' characters is kept whole. A NULL in either column makes CStr throw, which
-                    ' the Catch reports.
-                    Revenda = Strings.Right(Chave.clsCrypto(CStr(.Fields("CD_REVENDA_MIVORIO").Value), False), 3)
-                    Nome_Revenda = CStr(.Fields("DS_REVENDA").Value)
-                End If
+                Try
+                    ' If no customization row exists, both values stay empty. If several rows match,
+                    ' only the first is read.
+                    If .RecordCount > 0 Then
+                        ' The stored code is decrypted and only its last three characters are kept.
+                        ' For example, "000457" gives "457", and a result shorter than three
+                        ' characters is kept whole. A NULL in either column makes CStr throw, which
+                        ' the Catch reports.
+                        Revenda = Strings.Right(Chave.clsCrypto(CStr(.Fields("CD_REVENDA_MIVORIO").Value), False), 3)
+                        Nome_Revenda = CStr(.Fields("DS_REVENDA").Value)
+                    End If
 
-                ' Fecha o Objeto Recordset
-                If .State = 1 Then .Close()
+                Finally
+                    ' Fecha o Objeto Recordset
+                    If .State = 1 Then .Close()
+                End Try
             End With
 
             ' Releases this reference to the COM recordset.
@@ -445,7 +448,7 @@ Partial Public Class frm_Principal
     Private Sub mnu_Compras_Relatorios_Compras_Centro_Custo_Click(sender As System.Object, e As System.EventArgs) Handles mnu_Compras_Relatorios_Compras_Centro_Custo.Click
         frm_Rel_Compras_Centro_Custo = New frm_Rel_Compras
         ' This uses its own instance and name string, separate from the tipo-item report.
-        CentraMDIFilho_Relatorio(Me, frm_Rel_Compras_Centro_Custo, "frm_Rel_Compras_Centro_Custo", "Relatório de Compras por Tipo Item", "Compras", "Centro de Custo", 4)
+        CentraMDIFilho_Relatorio(Me, frm_Rel_Compras_Centro_Custo, "frm_Rel_Compras_Centro_Custo", "Relatório de Compras por Centro de Custo", "Compras", "Centro de Custo", 4)
     End Sub
 
     Private Sub mnu_Estoque_Industria_Ordem_Producao_Configuracoes_Click(sender As System.Object, e As System.EventArgs) Handles mnu_Estoque_Industria_Ordem_Producao_Configuracoes.Click
