@@ -10,7 +10,7 @@ Public Class FieldModel
     Public DisplayWidth As Integer = 10
     Public NumeroColunas As Integer
     Public DisplayWidthColHtml As Integer = 30
-    <Newtonsoft.Json.JsonProperty("eighty_min_score")>
+    <Newtonsoft.Json.JsonProperty("DataType")>
     Public DataType As String
     Public TipoControle As String
     Public LinkLookupDataSetNome As String
