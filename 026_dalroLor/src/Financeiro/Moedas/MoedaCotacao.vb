@@ -169,6 +169,8 @@ Public Class MoedaCotacao
             ' no debug symbols are present.
             st = New System.Diagnostics.StackTrace(ex, True)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name & vbNewLine & "Linha: " & st.GetFrame(0).GetFileLineNumber().ToString, GetType(MoedaCotacao).Name, Nothing)
+        Finally
+            If Rst.State = 1 Then Rst.Close()
         End Try
         ' Sorting again in memory keeps the list newest first. OrderByDescending is stable, so
         ' rates with the same date keep the query's order.
