@@ -103,10 +103,12 @@ Public Class FrmCadastroTPN
             If btnEditar.Enabled = False Or Controla = 4 Then ''Verifica se estou no metodo atualiza ou se é o botao cancelar
                 Dim consultaSql As String
 
-                consultaSql = String.Format("SELECT * FROM TBL_MATERIAIS_NCM_TPN WHERE CD_TPN = {0}", Me.dgvTpn.CurrentRow.Cells("CD_TPN").Value)
+                consultaSql = String.Format("SELECT * FROM TBL_MATERIAIS_NCM_TPN WHERE CD_TPN = {0}", txtCdTPN.Text)
                 FuncoesPraticagem.LocalizarDadosPorTag(Me.Controls, "TBL_MATERIAIS_NCM_TPN", consultaSql)
 
                 Me.CarregaGrid()
+            Else
+                Loading_Fim(False)
             End If
 
             ControlaBotoes(Controla)
@@ -318,6 +320,8 @@ Public Class FrmCadastroTPN
                             If e.CloseReason = CloseReason.MdiFormClosing Then
                                 Me.Dispose()
                             End If
+                        Else
+                            e.Cancel = True
                         End If
                     Case MsgBoxResult.No
                         ''Se optar por sair sem salvar e fechar a tela sempre limpar erros
@@ -368,11 +372,11 @@ Public Class FrmCadastroTPN
                       My.Application.Info.Title) = MsgBoxResult.No Then Exit Sub
         End If
 
-        Me.Novo(0)
-
         txtCdTPN.Text = ""
         txtNumeroCdTPN.Text = ""
         txtDescricaoTPN.Text = ""
+
+        Me.Novo(0)
 
     End Sub
 
@@ -406,6 +410,7 @@ Public Class FrmCadastroTPN
         Dim itemMenu As Integer
         '' Carrega dados do item selecionado no Grid
         If dgvTpn.RowCount > 0 Then
+            txtCdTPN.Text = dgvTpn.CurrentRow.Cells("CD_TPN").Value.ToString()
             itemMenu = 4
             Localizar(itemMenu)
         End If

@@ -59,14 +59,18 @@ Partial Public Class frmAcertoFinanceiroOperacoes
                     Select Case MsgBox(Me.Text & " não salvo." & vbCr & "Salvar Registro?", vbApplicationModal + vbQuestion + vbYesNoCancel + vbDefaultButton3, My.Application.Info.Title)
 
                         Case vbCancel
-                            ' Cancelling here is the only branch that stops the close; Yes and No
-                            ' both let it proceed.
+                            ' Cancel, and a Yes whose save fails, stop the close; No lets it
+                            ' proceed.
                             e.Cancel = True
                             Exit Sub
                         Case vbYes
                             ' The form is disposed explicitly only when the MDI parent is closing,
                             ' and on this branch only after Gravar returns True.
-                            If Gravar() = True AndAlso e.CloseReason = CloseReason.MdiFormClosing Then Me.Dispose()
+                            If Gravar() = True Then
+                                If e.CloseReason = CloseReason.MdiFormClosing Then Me.Dispose()
+                            Else
+                                e.Cancel = True
+                            End If
                         Case vbNo
                             Call frm_Principal.ErrorProvider.Clear()
                             If e.CloseReason = CloseReason.MdiFormClosing Then Me.Dispose()

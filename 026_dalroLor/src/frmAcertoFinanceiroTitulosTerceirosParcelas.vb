@@ -105,6 +105,8 @@ Public Class frmAcertoFinanceiroTitulosTerceirosParcelas
                     If Gravar() Then
                         ' Dispose is called here only when the MDI parent is closing.
                         If e.CloseReason = CloseReason.MdiFormClosing Then Me.Dispose()
+                    Else
+                        e.Cancel = True
                     End If
                 Case MsgBoxResult.No
                     frm_Principal.ErrorProvider.Clear()

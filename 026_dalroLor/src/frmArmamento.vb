@@ -84,6 +84,8 @@ Public Class frmArmamento
                                 If e.CloseReason = CloseReason.MdiFormClosing Then
                                     Me.Dispose()
                                 End If
+                            Else
+                                e.Cancel = True
                             End If
 
                         Case MsgBoxResult.No

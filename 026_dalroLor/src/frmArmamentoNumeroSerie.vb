@@ -80,12 +80,13 @@ Public Class frmArmamentoNumeroSerie
                         Case MsgBoxResult.Cancel  ' Verifica o botao pressionado e trata o evento
                             e.Cancel = True
                         Case MsgBoxResult.Yes
-                            ' A failed save does not set e.Cancel, so the close still goes ahead.
                             If Gravar() Then
                                 ' The form is disposed here only when the MDI parent is closing.
                                 If e.CloseReason = CloseReason.MdiFormClosing Then
                                     Me.Dispose()
                                 End If
+                            Else
+                                e.Cancel = True
                             End If
                         Case MsgBoxResult.No
                             frm_Principal.ErrorProvider.Clear()

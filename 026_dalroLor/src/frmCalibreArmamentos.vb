@@ -90,6 +90,10 @@ Public Class frmCalibreArmamentos
 
                                     End If
 
+                                Else
+
+                                    e.Cancel = True
+
                                 End If
 
                             Case vbNo '7

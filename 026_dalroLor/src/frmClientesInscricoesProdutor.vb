@@ -95,7 +95,7 @@ Public Class frmClientesInscricoesProdutor
             Dim msg As String
 
             ' btnEditar is disabled both while adding and while editing, so this is the "unsaved
-            ' data" case. Cancel keeps the form open. Yes and No both let it close.
+            ' data" case. Cancel, or Yes with a failed save, keeps the form open.
             If btnEditar.Enabled = False Then
 
                 msg = Me.Text & " não salvo." & Chr(13) & "Salvar Registro?"
@@ -113,6 +113,7 @@ Public Class frmClientesInscricoesProdutor
                             End If
                             Exit Sub
                         Else
+                            e.Cancel = True
                             Exit Sub
                         End If
                     Case vbNo

@@ -111,6 +111,8 @@ Public Class frmCodigoServicoFornecedor
                                 If e.CloseReason = CloseReason.MdiFormClosing Then
                                     Me.Dispose()
                                 End If
+                            Else
+                                e.Cancel = True
                             End If
 
                         Case MsgBoxResult.No

@@ -160,9 +160,11 @@ Public Class frmComprasItensSuspensaoTributos
                         Case Is = MsgBoxResult.Cancel
                             e.Cancel = True
                         Case Is = MsgBoxResult.Yes
-                            ' The form is disposed here only when saving succeeds and the close
-                            ' came from the Escape path.
-                            If Gravar() AndAlso e.CloseReason = CloseReason.MdiFormClosing Then
+                            ' A failed save keeps the form open. Otherwise it is disposed here only
+                            ' when the close came from the Escape path.
+                            If Not Gravar() Then
+                                e.Cancel = True
+                            ElseIf e.CloseReason = CloseReason.MdiFormClosing Then
                                 Me.Dispose()
                             End If
                         Case Is = MsgBoxResult.No

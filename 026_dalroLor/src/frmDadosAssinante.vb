@@ -248,6 +248,8 @@ Public Class frmDadosAssinante
                                 If e.CloseReason = CloseReason.MdiFormClosing Then
                                     Me.Dispose()
                                 End If
+                            Else
+                                e.Cancel = True
                             End If
                         Case MsgBoxResult.No
                             ' Discarding clears the error icons this form left on the main form's

@@ -473,7 +473,8 @@ Public Class frmDetalhamentoClassificacoes
 
                         ' The form is disposed here only when the MDI parent is closing. A normal
                         ' close disposes through FormClosed.
-                        Case MsgBoxResult.Yes : If Gravar() = True Then If e.CloseReason = CloseReason.MdiFormClosing Then Me.Dispose()
+                        Case MsgBoxResult.Yes : If Gravar() = False Then e.Cancel = True : Exit Sub
+                            If e.CloseReason = CloseReason.MdiFormClosing Then Me.Dispose()
 
                         Case MsgBoxResult.No : frm_Principal.ErrorProvider.Clear() : If e.CloseReason = CloseReason.MdiFormClosing Then Me.Dispose()
 

@@ -76,6 +76,8 @@ Public Class frmEmpresaConfiguracaoExportacaoConexaoBanco
                                 If e.CloseReason = System.Windows.Forms.CloseReason.MdiFormClosing Then
                                     Dispose()
                                 End If
+                            Else
+                                e.Cancel = True
                             End If
                         Case MsgBoxResult.No
                             frm_Principal.ErrorProvider.Clear()

@@ -72,6 +72,8 @@ Public Class frmGrupoMapaArmamentos
 								If e.CloseReason = CloseReason.MdiFormClosing Then
 									Me.Dispose()
 								End If
+							Else
+								e.Cancel = True
 							End If
 
 						Case vbNo

@@ -117,6 +117,8 @@ Partial Public Class frmOrdemServicoPraticagemManobras
                                 If e.CloseReason = CloseReason.MdiFormClosing Then
                                     Me.Dispose()
                                 End If
+                            Else
+                                e.Cancel = True
                             End If
                         Case MsgBoxResult.No
                             frm_Principal.ErrorProvider.Clear()

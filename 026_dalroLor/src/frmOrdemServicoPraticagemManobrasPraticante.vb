@@ -120,6 +120,8 @@ Public Class frmOrdemServicoPraticagemManobrasPraticante
 
                             End If
 
+                            If Not retorno Then e.Cancel = True
+
                         Case MsgBoxResult.No
 
                             frm_Principal.ErrorProvider.Clear()

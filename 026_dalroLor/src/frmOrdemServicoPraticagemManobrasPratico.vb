@@ -115,6 +115,8 @@ Public Class frmOrdemServicoPraticagemManobrasPratico
                                 If e.CloseReason = CloseReason.MdiFormClosing Then
                                     Me.Dispose()
                                 End If
+                            Else
+                                e.Cancel = True
                             End If
 
                         Case MsgBoxResult.No

@@ -119,6 +119,8 @@ Public Class frmOrdemServicoPraticagemManobrasRebocadores
                                 ' The form is disposed here only when the close came from the MDI
                                 ' parent or from Escape on the toolbar.
                                 If e.CloseReason = CloseReason.MdiFormClosing Then Me.Dispose()
+                            Else
+                                e.Cancel = True
                             End If
                             Exit Sub
                         Case MsgBoxResult.No

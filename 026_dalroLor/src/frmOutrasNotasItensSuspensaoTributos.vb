@@ -155,6 +155,8 @@ Public Class frmOutrasNotasItensSuspensaoTributos
                         Case MsgBoxResult.Yes
                             If Gravar() Then
                                 If e.CloseReason = CloseReason.MdiFormClosing Then Me.Dispose()
+                            Else
+                                e.Cancel = True
                             End If
                         Case MsgBoxResult.No
                             frm_Principal.ErrorProvider.Clear()

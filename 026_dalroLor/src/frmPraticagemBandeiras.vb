@@ -67,6 +67,8 @@ Public Class frmPraticagemBandeiras
                                 If e.CloseReason = CloseReason.MdiFormClosing Then
                                     [Dispose]()
                                 End If
+                            Else
+                                e.Cancel = True
                             End If
                         Case MsgBoxResult.No
                             frm_Principal.ErrorProvider.Clear()

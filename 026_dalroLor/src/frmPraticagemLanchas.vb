@@ -140,6 +140,8 @@ Public Class frmPraticagemLanchas
                                     Dispose()
                                 End If
 
+                            Else
+                                e.Cancel = True
                             End If
 
                         Case MsgBoxResult.No   'Responder Não

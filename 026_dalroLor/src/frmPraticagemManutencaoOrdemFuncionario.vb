@@ -189,6 +189,8 @@ Public Class frmPraticagemManutencaoOrdemFuncionario
                                 If e.CloseReason = CloseReason.MdiFormClosing Then
                                     Me.Dispose()
                                 End If
+                            Else
+                                e.Cancel = True
                             End If
 
                         Case MsgBoxResult.No

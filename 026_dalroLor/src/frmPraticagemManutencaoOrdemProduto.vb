@@ -141,6 +141,8 @@ Public Class frmPraticagemManutencaoOrdemProduto
                                 If e.CloseReason = CloseReason.MdiFormClosing Then
                                     MyBase.Dispose()
                                 End If
+                            Else
+                                e.Cancel = True
                             End If
 
                         Case Is = vbNo

@@ -104,6 +104,8 @@ Public Class frmPraticagemManutencaoOrdemServico
                                 If e.CloseReason = CloseReason.MdiFormClosing Then
                                     Me.Dispose()
                                 End If
+                            Else
+                                e.Cancel = True
                             End If
                         Case vbNo
                             frm_Principal.ErrorProvider.Clear()

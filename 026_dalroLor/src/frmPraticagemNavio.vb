@@ -65,6 +65,8 @@ Public Class frmPraticagemNavio
                                 If e.CloseReason = CloseReason.MdiFormClosing Then
                                     Me.Dispose()
                                 End If
+                            Else
+                                e.Cancel = True
                             End If
                         Case MsgBoxResult.No
                             frm_Principal.ErrorProvider.Clear()

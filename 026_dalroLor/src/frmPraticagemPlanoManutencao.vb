@@ -81,6 +81,8 @@ Public Class frmPraticagemPlanoManutencao
                                     'SIM! UTILIZAR DISPOSE
                                     Me.Dispose()
                                 End If
+                            Else
+                                e.Cancel = True
                             End If
                         Case MsgBoxResult.No 'NÃO!
 

@@ -101,6 +101,8 @@ Public Class frmPraticagemPlanoManutencaoProdutos
                                     If e.CloseReason = CloseReason.MdiFormClosing Then
                                         Me.Dispose()
                                     End If
+                                Else
+                                    e.Cancel = True
                                 End If
                             Case vbNo
                                 frm_Principal.ErrorProvider.Clear()

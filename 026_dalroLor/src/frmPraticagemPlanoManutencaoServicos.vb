@@ -102,6 +102,7 @@ Public Class frmPraticagemPlanoManutencaoServicos
                             If Gravar() Then
                                 If e.CloseReason = CloseReason.MdiFormClosing Then Me.Dispose()
                             Else
+                                e.Cancel = True
                                 Exit Sub
                             End If
                         Case MsgBoxResult.No

@@ -65,7 +65,9 @@ Public Class frmPraticagemPortos
                             e.Cancel = True
                             Exit Sub
                         Case MsgBoxResult.Yes
-                            If (Gravar() = True AndAlso e.CloseReason = CloseReason.MdiFormClosing) Then
+                            If Gravar() = False Then
+                                e.Cancel = True
+                            ElseIf e.CloseReason = CloseReason.MdiFormClosing Then
                                 MyBase.Dispose()
                             End If
                         Case MsgBoxResult.No

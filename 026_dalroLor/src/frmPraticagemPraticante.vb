@@ -67,6 +67,8 @@ Public Class frmPraticagemPraticante
                                 If e.CloseReason = CloseReason.MdiFormClosing Then
                                     MyBase.Dispose()
                                 End If
+                            Else
+                                e.Cancel = True
                             End If
                         Case MsgBoxResult.No
                             '*** Joga o formulário conteúdo da coleção na variavel para deleta-lo

@@ -71,7 +71,8 @@ Public Class frmPraticagemPratico
                         ' Me.Dispose is only reached for the MdiFormClosing reason, which is also
                         ' the reason built by the Escape emulation. If Gravar fails, the form
                         ' stays open.
-                        Case MsgBoxResult.Yes : If Me.Gravar() Then If e.CloseReason = CloseReason.MdiFormClosing Then Me.Dispose()
+                        Case MsgBoxResult.Yes : If Not Me.Gravar() Then e.Cancel = True : Exit Sub
+                            If e.CloseReason = CloseReason.MdiFormClosing Then Me.Dispose()
                         Case MsgBoxResult.No
                             frm_Principal.ErrorProvider.Clear()
                             If e.CloseReason = CloseReason.MdiFormClosing Then Me.Dispose()

@@ -70,6 +70,8 @@ Public Class frmPraticagemTipoNavio
                             If e.CloseReason = CloseReason.MdiFormClosing Then
                                 Me.Dispose()
                             End If
+                        Else
+                            e.Cancel = True
                         End If
                     ElseIf Resposta = MsgBoxResult.No Then
                         frm_Principal.ErrorProvider.Clear()

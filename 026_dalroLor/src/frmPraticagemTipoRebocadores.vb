@@ -68,6 +68,8 @@ Public Class frmPraticagemTipoRebocadores
                                 If e.CloseReason = CloseReason.MdiFormClosing Then
                                     Me.Dispose()
                                 End If
+                            Else
+                                e.Cancel = True
                             End If
                         Case vbNo
                             frm_Principal.ErrorProvider.Clear()

@@ -59,6 +59,8 @@ Public Class frmRegistroArmamento
                                 If e.CloseReason = CloseReason.MdiFormClosing Then
                                     Me.Dispose() 'Libera Memória
                                 End If
+                            Else
+                                e.Cancel = True
                             End If
 
                         Case MsgBoxResult.No

@@ -75,6 +75,8 @@ Public Class frmTabelaPrecosPraticagemManobra
                                 If e.CloseReason = CloseReason.MdiFormClosing Then
                                     Me.Dispose()
                                 End If
+                            Else
+                                e.Cancel = True
                             End If
                         Case MsgBoxResult.No
                             ' Limpar Deteccao Erros

@@ -386,6 +386,8 @@ Public Class frmTipoArmamento
                                     ' closing.
                                     Dispose()
                                 End If
+                            Else
+                                e.Cancel = True
                             End If
                         Case vbNo
                             frm_Principal.ErrorProvider.Clear()
