@@ -137,7 +137,7 @@ Public Class FrmCategoriasMateriais
                 If MsgBox("Salvar Registro?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, My.Application.Info.Title) = MsgBoxResult.Yes Then
                     'Caso esteja apto para salvar, então valida, caso contrario não chama nova
                     If FiltrosValidos() = True Then
-                        Return Gravar()
+                        If Not Gravar() Then Return False
                     Else
                         Return False
                     End If
@@ -191,7 +191,10 @@ Public Class FrmCategoriasMateriais
         ' the dialog sets it.
         Codigo_Pesquisado = 0
         ChamarFormularioPesquisa()
-        Localizar(Codigo_Pesquisado)
+        If SelecionouRegistroPesquisa Then
+            SelecionouRegistroPesquisa = False
+            Localizar(Codigo_Pesquisado)
+        End If
 
     End Sub
     ''' <summary>
@@ -252,7 +255,7 @@ Public Class FrmCategoriasMateriais
                 End If
             End If
             'Caso não tenha um registro então ele irá cancelar o registro
-        ElseIf MsgBox("Cancelar Cadastro?", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) <> MsgBoxResult.No Then
+        ElseIf btnExcluir.Enabled AndAlso MsgBox("Cancelar Cadastro?", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) <> MsgBoxResult.No Then
             Novo(False)
         End If
 

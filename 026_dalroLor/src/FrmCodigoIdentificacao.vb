@@ -311,9 +311,9 @@ Public Class FrmCodigoIdentificacao
 
                     If MsgBox("Salvar Registro?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, My.Application.Info.Title) = MsgBoxResult.Yes Then
                         If ValidarDadosInformados() Then
-                            ' If the save succeeds, Gravar leaves the form in find mode, and no
-                            ' blank record is started.
-                            Return Gravar()
+                            ' A failed save keeps the input on screen; after a save the blank
+                            ' record is started below.
+                            If Not Gravar() Then Return False
                         Else
                             Return False
                         End If

@@ -95,7 +95,7 @@ Public Class FrmMateriaisCategorias
                     If Not FiltrosValidos() Then
                         Return False
                     End If
-                    Return Gravar()
+                    If Not Gravar() Then Return False
                 End If
             End If
         End If
