@@ -170,21 +170,25 @@ Public Class FrmCodigoIdentificacao
     End Function
 
     Private Function Gravar() As Boolean
+        ' The save shortcut key and Enter or Tab in the code field call Gravar directly. This
+        ' guard keeps those paths from saving outside add or edit mode. Exit Function returns
+        ' False.
+        If Not btnSalvar.Enabled Then Exit Function
+
         ' Any count above zero means this service already links this code to this branch.
         If ValidarFilialCodigoIdentificacaoAGravar() > 0 Then
             MsgBox("Filial Já Cadastrada Para Este Código de Identificação!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
             Return False
         End If
 
-        ' The save shortcut key and Enter or Tab in the code field call Gravar directly. This
-        ' guard keeps those paths from saving outside add or edit mode. Exit Function returns
-        ' False.
-        If Not btnSalvar.Enabled Then Exit Function
         If Not ValidarDadosInformados() Then Return False
 
         ' A zero key means the entry has not been saved yet, so a new key comes from idMaximo. Any
-        ' other value is the key of the row opened from the grid, and that row is saved under it.
-        If GravarDadosPorTag(Me.Controls, "TBL_IDENTIFICACAO_FILIAL", "CD_ID", If(_codigoAtual = 0, idMaximo(), _codigoAtual)) Then
+        ' other value is the key of the row opened from the grid or saved last, and that row is
+        ' saved under it.
+        Dim chave = If(_codigoAtual = 0, idMaximo(), _codigoAtual)
+        If GravarDadosPorTag(Me.Controls, "TBL_IDENTIFICACAO_FILIAL", "CD_ID", chave) Then
+            _codigoAtual = chave
 
             Call ControlarBotoes(LocalizarRegistro)
             CarregarGrid()
@@ -349,9 +353,9 @@ Public Class FrmCodigoIdentificacao
     End Sub
 
     Private Sub Cancelar()
-        If IsNumeric(txtCodigoIdentificacao.Text) Then
-            ' The text is converted to Integer implicitly for Localizar.
-            Call Localizar(txtCodigoIdentificacao.Text)
+        If _codigoAtual <> 0 Then
+            ' The stored row key is converted to Integer implicitly for Localizar.
+            Call Localizar(_codigoAtual)
         Else
             Call ControlarBotoes(AdicionarRegistro)
         End If
@@ -472,6 +476,6 @@ Public Class FrmCodigoIdentificacao
     Private Sub txtFilial_KeyDown(sender As Object, e As KeyEventArgs) Handles txtFilial.KeyDown
         ' Enter moves focus to the next control and F5 opens the branch search.
         If e.KeyCode = Keys.Enter Then SelectNextControl(ActiveControl, True, True, True, False)
-        If e.KeyCode = Keys.F5 Then ChamarTelaPesquisaFilial()
+        If e.KeyCode = Keys.F5 Then btnFilial_Click(btnFilial, EventArgs.Empty)
     End Sub
 End Class
