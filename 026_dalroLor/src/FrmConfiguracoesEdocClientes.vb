@@ -242,6 +242,7 @@ Public Class frmConfiguracoesEdocClientes
 
         Dim retornoPesquisa = New frmPesquisaPadraoPraticagem(parametrosPesquisa, 0)
         retornoPesquisa.ShowDialog()
+        retornoPesquisa.Dispose()
     End Function
 
     Private Sub Pesquisar()
@@ -295,40 +296,44 @@ Public Class frmConfiguracoesEdocClientes
         If UsaIntegracaoZen2() Then
 
             Loading_Inicia(False)
+            Try
 
-            Dim pastas = zenServico.ConsultarPastasIntegracaoZen()
+                Dim pastas = zenServico.ConsultarPastasIntegracaoZen()
 
-            trvBoleto.BeginUpdate()
-            trvDanfe.BeginUpdate()
-            trvXml.BeginUpdate()
+                trvBoleto.BeginUpdate()
+                trvDanfe.BeginUpdate()
+                trvXml.BeginUpdate()
 
-            For Each pasta In pastas
-                trvBoleto.Nodes.Add("0", pasta.PastaNome)
-                trvDanfe.Nodes.Add("0", pasta.PastaNome)
-                trvXml.Nodes.Add("0", pasta.PastaNome)
+                For Each pasta In pastas
+                    trvBoleto.Nodes.Add("0", pasta.PastaNome)
+                    trvDanfe.Nodes.Add("0", pasta.PastaNome)
+                    trvXml.Nodes.Add("0", pasta.PastaNome)
 
-                For Each subpasta As Subpasta In pasta.Subpastas
-                    trvBoleto.Nodes(trvBoleto.Nodes.Count - 1).Nodes.Add(New TreeNode() With {
-                           .Tag = subpasta, .Text = subpasta.SubpastaNome})
-                    trvDanfe.Nodes(trvDanfe.Nodes.Count - 1).Nodes.Add(New TreeNode() With {
-                           .Tag = subpasta, .Text = subpasta.SubpastaNome})
-                    trvXml.Nodes(trvXml.Nodes.Count - 1).Nodes.Add(New TreeNode() With {
-                           .Tag = subpasta, .Text = subpasta.SubpastaNome})
+                    For Each subpasta As Subpasta In pasta.Subpastas
+                        trvBoleto.Nodes(trvBoleto.Nodes.Count - 1).Nodes.Add(New TreeNode() With {
+                               .Tag = subpasta, .Text = subpasta.SubpastaNome})
+                        trvDanfe.Nodes(trvDanfe.Nodes.Count - 1).Nodes.Add(New TreeNode() With {
+                               .Tag = subpasta, .Text = subpasta.SubpastaNome})
+                        trvXml.Nodes(trvXml.Nodes.Count - 1).Nodes.Add(New TreeNode() With {
+                               .Tag = subpasta, .Text = subpasta.SubpastaNome})
+                    Next
+
                 Next
 
-            Next
+            Finally
+                trvBoleto.EndUpdate()
+                trvDanfe.EndUpdate()
+                trvXml.EndUpdate()
 
-            trvBoleto.EndUpdate()
-            trvDanfe.EndUpdate()
-            trvXml.EndUpdate()
-
-            Loading_Fim(False)
+                Loading_Fim(False)
+            End Try
         Else
 
             Dim chave As String = retornarValorConsulta(Of String)(String.Format("SELECT DS_CHAVE_ACESSO_WS_EDOC FROM TBL_USUARIOS WHERE CD_CODUSUARIO = {0}", Codigo_Usuario), "", False)
 
             If chave = String.Empty Then
                 MsgBox(String.Format("Chave de acesso não configurada para o usuário, não foi possível obter as categorias. {0}.", Codigo_Usuario), MsgBoxStyle.Information, "Atenção")
+                Exit Sub
             End If
 
             Dim categorias As List(Of Categoria) = New IntegracaoEDoc().BuscarCategorias(String.Format("{0}api/v1/{1}/categorias", txtUrl.Text, chave))
@@ -336,6 +341,9 @@ Public Class frmConfiguracoesEdocClientes
                 trvBoleto.BeginUpdate()
                 trvDanfe.BeginUpdate()
                 trvXml.BeginUpdate()
+                trvBoleto.Nodes.Clear()
+                trvDanfe.Nodes.Clear()
+                trvXml.Nodes.Clear()
                 For x = 0 To categorias.Count - 1
 
                     trvBoleto.Nodes.Add("0", categorias(x).Descricao)
@@ -714,7 +722,7 @@ Public Class frmConfiguracoesEdocClientes
 
     Private Function BuscarRegistrosPorFilial() As Integer
 
-        Dim qtd As Integer = retornarValorConsulta(Of Integer)(String.Format("SELECT ISNULL(COUNT(CD_ID), 0) FROM TBL_CONFIGURACOES_EDOC_CLIENTES WHERE (CD_FILIAL IS NULL {0} ) {1} ", If(IsNumeric(txtFilial.Text), String.Format(" OR CD_FILIAL <> {0}", txtFilial.Text), ""), If(lblCod.Text <> "", String.Format(" AND CD_ID <> {0}", lblCod.Text), "")), 0, False)
+        Dim qtd As Integer = retornarValorConsulta(Of Integer)(String.Format("SELECT ISNULL(COUNT(CD_ID), 0) FROM TBL_CONFIGURACOES_EDOC_CLIENTES WHERE (CD_FILIAL IS NULL {0} ) {1} ", If(IsNumeric(txtFilial.Text), String.Format(" OR CD_FILIAL = {0}", txtFilial.Text), ""), If(lblCod.Text <> "", String.Format(" AND CD_ID <> {0}", lblCod.Text), "")), 0, False)
 
         Return qtd
     End Function
