@@ -201,6 +201,7 @@ Public Class FrmDetalhamentoComissaoPedidos
             ' A row was found but its salesperson code is not an integer, so no name is looked up.
             lblVendedor.Text = ""
         ElseIf txtItem.Text <> "" Then
+            LimparCampos()
             Localizar(_codigoAtual)
         End If
 
@@ -382,6 +383,7 @@ Public Class FrmDetalhamentoComissaoPedidos
 
             Return True
         Catch ex As Exception
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Return False
         End Try
     End Function
@@ -581,7 +583,7 @@ Public Class FrmDetalhamentoComissaoPedidos
 
     Private Sub txtOBS_KeyDown(sender As Object, e As KeyEventArgs) Handles txtOBS.KeyDown
         If e.KeyCode = Keys.Enter Then
-            _evento = AdicionarRegistro
+            If _evento <> AlterarRegistro Then _evento = AdicionarRegistro
             Gravar()
         End If
     End Sub
