@@ -201,6 +201,7 @@ Partial Public Class FrmEmpresaIntegracaoConfiguracao
         ' The dialog is modal, so the caller's check of the selection flag runs only after the
         ' search window is closed.
         frmPesquisaPadraoPraticagem.ShowDialog()
+        frmPesquisaPadraoPraticagem.Dispose()
 
     End Function
 
@@ -229,6 +230,7 @@ Partial Public Class FrmEmpresaIntegracaoConfiguracao
 
         sqlPesquisa = Nothing
         frmPesquisaPadraoPraticagem.ShowDialog()
+        frmPesquisaPadraoPraticagem.Dispose()
 
     End Function
 
@@ -258,6 +260,7 @@ Partial Public Class FrmEmpresaIntegracaoConfiguracao
 
         sqlPesquisa = Nothing
         frmPesquisaPadraoPraticagem.ShowDialog()
+        frmPesquisaPadraoPraticagem.Dispose()
 
     End Function
 
