@@ -70,9 +70,12 @@ Partial Public Class FrmEmpresaIntegracaoConfiguracao
 
         If txtGeraisPeriodoCicloIntegracao.Text <> "" Then
             ' The 0.5 limit pairs with the message's 30 seconds, so the period is in minutes. For
-            ' example, 0.25 is rejected and 1 passes. Non-numeric text is handed to Decimal.Parse,
-            ' which reads it with the current culture.
-            If Decimal.Parse(txtGeraisPeriodoCicloIntegracao.Text) < 0.5 Then
+            ' example, 0.25 is rejected and 1 passes. The text is read by Decimal.TryParse with
+            ' the current culture, and non-numeric text gets its own message.
+            Dim lPeriodo As Decimal
+            If Not Decimal.TryParse(txtGeraisPeriodoCicloIntegracao.Text, lPeriodo) Then
+                lMensagem = "Valor inválido"
+            ElseIf lPeriodo < 0.5 Then
                 lMensagem = "O período não deve ser menor que 30 segundos"
             End If
         End If
