@@ -183,6 +183,8 @@ Partial Public Class FrmEmpresaIntegracaoConfiguracao
                             If Gravar() Then
                                 ' Dispose is called only when the MDI parent is closing.
                                 If e.CloseReason = CloseReason.MdiFormClosing Then Me.Dispose()
+                            Else
+                                e.Cancel = True
                             End If
 
                         Case MsgBoxResult.No
@@ -343,7 +345,7 @@ Partial Public Class FrmEmpresaIntegracaoConfiguracao
 
         Provider_Erro(frm_Principal.ErrorProvider, txtFormaPagamentoLancamentos, If(cmbImportarLancamentos.SelectedIndex = 1 AndAlso txtFormaPagamentoLancamentos.Text = "", "Campo Obrigatorio", ""), ErrorIconAlignment.MiddleLeft)
 
-        Provider_Erro(frm_Principal.ErrorProvider, txtGeraisPeriodoCicloIntegracao, If(cmbGeraisIntegracaoAutomatizada.SelectedIndex > 0 AndAlso txtGeraisConexaoIntegracao.Text = String.Empty, "Campo obrigatório", ""), ErrorIconAlignment.MiddleLeft)
+        Provider_Erro(frm_Principal.ErrorProvider, txtGeraisPeriodoCicloIntegracao, If(cmbGeraisIntegracaoAutomatizada.SelectedIndex > 0 AndAlso txtGeraisPeriodoCicloIntegracao.Text = String.Empty, "Campo obrigatório", ""), ErrorIconAlignment.MiddleLeft)
         Provider_Erro(frm_Principal.ErrorProvider, txtDataInicialIntegracao, If(txtDataInicialIntegracao.Text = String.Empty AndAlso cmbGeraisIntegracaoAutomatizada.SelectedIndex > 0, "Campo obrigatório", ""), ErrorIconAlignment.MiddleLeft)
 
         ' Payable defaults are required only when automation is on and the duplicatas combo is at
