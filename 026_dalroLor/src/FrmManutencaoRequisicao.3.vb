@@ -29,7 +29,7 @@ Partial Public Class FrmManutencaoRequisicao
 
 		' The returned quantity builds up: the amount returned before the edit plus the amount
 		' just typed. For example, 2 already returned and 3 typed gives 5.
-		dgvProdutos.CurrentRow.Cells("NR_QUANTIDADE_DEVOLVIDA").Value = Convert.ToDouble(RequisicaoItem.QuantidadeDevolvida) + CDbl(dgvProdutos.CurrentRow.Cells("NR_QUANTIDADE").Value.ToString.Replace(",", "."))
+		dgvProdutos.CurrentRow.Cells("NR_QUANTIDADE_DEVOLVIDA").Value = Convert.ToDouble(RequisicaoItem.QuantidadeDevolvida) + CDbl(dgvProdutos.CurrentRow.Cells("NR_QUANTIDADE").Value)
 
 		' Remaining quantity is the original minus everything returned: 10 - 5 = 5.
 		Dim quantidadeFinal = dgvProdutos.CurrentRow.Cells("NR_QUANTIDADE_ORIGINAL").Value - dgvProdutos.CurrentRow.Cells("NR_QUANTIDADE_DEVOLVIDA").Value
@@ -37,9 +37,9 @@ Partial Public Class FrmManutencaoRequisicao
 
 		' A discount typed as a value is kept, and the percentage is derived from it. Assigning to
 		' an Integer rounds, so 15 on 40 (37.5%) becomes 38. When the remaining quantity is zero,
-		' the division gives infinity or NaN and the Integer conversion throws.
+		' the percentage is taken as zero.
 		If dgvProdutos.CurrentRow.Cells("X_VALOR_DESCONTO_DIGITADO").Value Then
-			porcentagemDesconto = dgvProdutos.CurrentRow.Cells("VL_DESCONTO").Value / valorNovoItem * 100
+			porcentagemDesconto = If(valorNovoItem = 0, 0, dgvProdutos.CurrentRow.Cells("VL_DESCONTO").Value / valorNovoItem * 100)
 			valorDesconto = dgvProdutos.CurrentRow.Cells("VL_DESCONTO").Value
 		Else
 			' A percentage discount is kept, and the value is recomputed on the new amount: 10% of
@@ -149,8 +149,11 @@ Partial Public Class FrmManutencaoRequisicao
 		Try
 			If FiltrosValidos() Then
 				Loading_Inicia(False)
-				PopularGridRequisicao()
-				Loading_Fim(False)
+				Try
+					PopularGridRequisicao()
+				Finally
+					Loading_Fim(False)
+				End Try
 			End If
 		Catch ex As Exception
 			Trata_Erros(ex.Message & vbNewLine & "Natureza Do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
@@ -428,6 +431,7 @@ Partial Public Class FrmManutencaoRequisicao
 		RequisicaoItem = New RequisicaoItem With {
 			.CodigoRequisicao = dgvProdutos.CurrentRow.Cells("CD_REQUISICAO").Value,
 		.Item = dgvProdutos.CurrentRow.Cells("CD_ITEM").Value,
+		.ValorUnitario = dgvProdutos.CurrentRow.Cells("VL_UNITARIO").Value,
 		.Quantidade = dgvProdutos.CurrentRow.Cells("NR_QUANTIDADE").Value,
 		.ValorDesconto = dgvProdutos.CurrentRow.Cells("VL_DESCONTO").Value,
 		.ValorTotal = dgvProdutos.CurrentRow.Cells("VL_TOTAL").Value,
