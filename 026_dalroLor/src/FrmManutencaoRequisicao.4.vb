@@ -122,6 +122,7 @@ Partial Public Class FrmManutencaoRequisicao
             Dim frmPesquisa As New frmPesquisaPadraoPraticagem(parametrosDePesquisa, 0)
             sql = Nothing
             frmPesquisa.ShowDialog()
+            frmPesquisa.Dispose()
 
             ' Only a positive code means a row was chosen in the dialog.
             If Codigo_Pesquisado > 0 Then
@@ -157,6 +158,7 @@ Partial Public Class FrmManutencaoRequisicao
             Dim frmPesquisa As New frmPesquisaPadraoPraticagem(parametrosDePesquisa, 0)
             sql = Nothing
             frmPesquisa.ShowDialog()
+            frmPesquisa.Dispose()
 
             If Codigo_Pesquisado > 0 Then
                 Call BuscaNomePesquisaSecundaria(Codigo_Pesquisado, "TBL_FINANCEIRO_FORMAS_PAGAMENTO", lblFormaPagamento, txtFormaPagamento, "DS_FORMA_PAGAMENTO", "CD_FORMA_PAGAMENTO", "", True, False)
@@ -198,6 +200,7 @@ Partial Public Class FrmManutencaoRequisicao
             Dim frmPesquisa As New frmPesquisaPadraoPraticagem(parametrosDePesquisa, 0)
             sql = Nothing
             frmPesquisa.ShowDialog()
+            frmPesquisa.Dispose()
 
             If Codigo_Pesquisado > 0 Then
                 Call BuscaNomePesquisaSecundaria(Codigo_Pesquisado, "TBL_ENTIDADES", lblEntidade, txtEntidade, "DS_ENTIDADE", "CD_ENTIDADE", "", True, False)
@@ -239,6 +242,7 @@ Partial Public Class FrmManutencaoRequisicao
             Dim frmPesquisa As New frmPesquisaPadraoPraticagem(parametrosDePesquisa, 0)
             sql = Nothing
             frmPesquisa.ShowDialog()
+            frmPesquisa.Dispose()
 
             If Codigo_Pesquisado > 0 Then
                 Call BuscaNomePesquisaSecundaria(Codigo_Pesquisado, "TBL_ENTIDADES", lblVendedor, txtVendedor, "DS_ENTIDADE", "CD_ENTIDADE", "", True, False)
@@ -289,6 +293,7 @@ Partial Public Class FrmManutencaoRequisicao
             Dim frmPesquisa As New frmPesquisaPadraoPraticagem(parametrosDePesquisa, 0)
             sql = Nothing
             frmPesquisa.ShowDialog()
+            frmPesquisa.Dispose()
 
             If Codigo_Pesquisado > 0 Then
                 Call BuscaNomePesquisaSecundaria(Codigo_Pesquisado, "SEL_REQUISICAO", lblRequisicao, txtRequisicao, "CD_REQUISICAO", "CD_REQUISICAO", "", True, False)
