@@ -24,6 +24,7 @@ Partial Public Class FrmManutencaoRequisicao
     ''' transaction is finalized.
     ''' </summary>
     Private Sub FinalizarRequisicao(ByVal codigoRequisicao As Integer)
+        Dim crsItens As ADODB.Recordset = Nothing
         Try
             ' The grid row must exist for this code. First throws otherwise, and the Catch reports
             ' the error.
@@ -66,7 +67,7 @@ Partial Public Class FrmManutencaoRequisicao
             frm_Principal.st_Status.Text = "Aguarde... Atualizando Estoque - Gerando Entrada."
             Application.DoEvents()
 
-            Dim crsItens As New ADODB.Recordset
+            crsItens = New ADODB.Recordset
             crsItens.ActiveConnection = CnBanco
             ' Defina o tipo de cursor 
             crsItens.CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -154,6 +155,7 @@ Partial Public Class FrmManutencaoRequisicao
             End If
 
         Catch ex As Exception
+            If crsItens IsNot Nothing AndAlso crsItens.State = ADODB.ObjectStateEnum.adStateOpen Then crsItens.Close()
             Transacao_Cancelar(Me)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
         End Try
@@ -292,6 +294,7 @@ Partial Public Class FrmManutencaoRequisicao
     End Sub
 
     Private Sub dgvProdutos_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgvProdutos.EditingControlShowing
+        RemoveHandler CType(e.Control, TextBox).KeyPress, AddressOf SomenteNumerosDecimal_KeyPress
         AddHandler CType(e.Control, TextBox).KeyPress, AddressOf SomenteNumerosDecimal_KeyPress
     End Sub
 
