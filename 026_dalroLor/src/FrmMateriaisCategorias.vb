@@ -42,7 +42,7 @@ Public Class FrmMateriaisCategorias
         Select Case KeyCode
             Case Variaveis.Cd_InfoTab
                 Informacao_Tabelas(Me, "", "")
-            Case Variaveis.Cd_Salvar, Keys.F5
+            Case Variaveis.Cd_Salvar
                 Gravar()
             Case Variaveis.Cd_Cancelar
                 Cancelar()
@@ -160,7 +160,7 @@ Public Class FrmMateriaisCategorias
             frm_Principal.st_Status.Text = "Aguarde... Excluíndo Dados."
             System.Windows.Forms.Application.DoEvents()
 
-            Dim x As Boolean = RepositorioBaseEmpresarial.ObterInstancia.BuscarPorQuery(Of Boolean)($"SELECT X_INTEGRAR_ECOMMERCE FROM TBL_CATEGORIA_MATERIAL WHERE CD_CATEGORIA = {lblCodigo.Text}")
+            Dim x As Boolean = RepositorioBaseEmpresarial.ObterInstancia.BuscarPorQuery(Of Boolean)($"SELECT X_INTEGRAR_ECOMMERCE FROM TBL_CATEGORIA_MATERIAL WHERE CD_CATEGORIA = {txtCodigoCategoria.Text}")
 
             If x Then
                 MsgBox($"Categorias vinculadas ao ecommerce não podem ser excluídas.", MsgBoxStyle.Information, My.Application.Info.Title)
@@ -316,15 +316,15 @@ Public Class FrmMateriaisCategorias
         query.AppendLine("	END AS X_INTEGRAR_ECOMMERCE,")
         query.AppendLine("	CATEGORIA.CD_CATEGORIA_PAI , CATEGORIA_PAI.DS_CATEGORIA AS DS_CATEGORIA_PAI	")
         query.AppendLine("FROM TBL_CATEGORIA_MATERIAL CATEGORIA")
-        query.AppendLine("JOIN TBL_CATEGORIA_MATERIAL CATEGORIA_PAI")
-        query.AppendLine("	ON CATEGORIA_PAI.CD_CATEGORIA = CATEGORIA.CD_CATEGORIA")
+        query.AppendLine("LEFT JOIN TBL_CATEGORIA_MATERIAL CATEGORIA_PAI")
+        query.AppendLine("	ON CATEGORIA_PAI.CD_CATEGORIA = CATEGORIA.CD_CATEGORIA_PAI")
 
         Dim parametros As New ParametrosPesquisa
         parametros.tituloFormulario = "Pesquisa de Armadores"
         parametros.AdicionarColunaGrid("Código", "CATEGORIA.CD_CATEGORIA", False, 160, True, False, DataGridViewContentAlignment.NotSet)
         parametros.AdicionarColunaGrid("Descrição", "CATEGORIA.DS_CATEGORIA", True, 400, True, True, DataGridViewContentAlignment.NotSet)
         parametros.AdicionarColunaGrid("Ativo", "X_ATIVO", False, 250, False, False, DataGridViewContentAlignment.NotSet)
-        parametros.AdicionarColunaGrid("Ecommerce", "X_ECOMMERCE", False, 250, False, False, DataGridViewContentAlignment.NotSet)
+        parametros.AdicionarColunaGrid("Ecommerce", "X_INTEGRAR_ECOMMERCE", False, 250, False, False, DataGridViewContentAlignment.NotSet)
         parametros.AdicionarColunaGrid("Código Pai", "CD_CATEGORIA_PAI", False, 160, True, False, DataGridViewContentAlignment.NotSet)
         parametros.AdicionarColunaGrid("Descrição Pai", "DS_CATEGORIA_PAI", True, 250, False, False, DataGridViewContentAlignment.NotSet)
         parametros.tabelaPesquisa = "TBL_CATEGORIA_MATERIAL"
