@@ -466,6 +466,7 @@ Public Class FrmCategoriasMateriais
         Dim form As New frmPesquisaPadraoPraticagem(parametros, 0)
 
         form.ShowDialog()
+        form.Dispose()
 
         Return Codigo_Pesquisado
 

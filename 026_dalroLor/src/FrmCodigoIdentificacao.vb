@@ -97,6 +97,7 @@ Public Class FrmCodigoIdentificacao
         parametros.habilitaMultSelecao = True
         Dim tela As New frmPesquisaPadraoPraticagem(parametros, 0)
         tela.ShowDialog()
+        tela.Dispose()
     End Sub
 
     Private Sub btnFilial_Click(sender As Object, e As EventArgs) Handles btnFilial.Click

@@ -453,6 +453,7 @@ Public Class FrmDetalhamentoComissaoPedidos
 
         Dim frmPesquisa = New frmPesquisaPadraoPraticagem(parametros, 0)
         frmPesquisa.ShowDialog()
+        frmPesquisa.Dispose()
     End Sub
 
     ''' <summary>

@@ -331,6 +331,7 @@ Public Class FrmMateriaisCategorias
         parametros.sqlPesquisa = query.ToString
         Dim TelaPesquisa = New frmPesquisaPadraoPraticagem(parametros, 0)
         TelaPesquisa.ShowDialog()
+        TelaPesquisa.Dispose()
 
         Return Nothing
     End Function

@@ -124,7 +124,9 @@ Public Class FrmModalidadeAplicacao
                             ' Dispose happens only for the MdiFormClosing reason, and only when
                             ' the save succeeded. Other close reasons are left to the normal
                             ' close.
-                            If (Gravar()) AndAlso e.CloseReason = CloseReason.MdiFormClosing Then
+                            If Not Gravar() Then
+                                e.Cancel = True
+                            ElseIf e.CloseReason = CloseReason.MdiFormClosing Then
                                 Dispose()
                             End If
                         Case MsgBoxResult.No
@@ -291,13 +293,14 @@ Public Class FrmModalidadeAplicacao
         If gravou Then
             ChamarFormularioPesquisa()
             ' ChamarFormularioPesquisa resets Codigo_Pesquisado to 0 before the modal dialog. A
-            ' search closed without a choice therefore looks up code 0.
-            Localizar(Codigo_Pesquisado)
+            ' search closed without a choice therefore leaves the current record as it is.
+            If Codigo_Pesquisado <> 0 Then Localizar(Codigo_Pesquisado)
         End If
     End Sub
 
     Private Sub Localizar(ByVal codigoModalidade As String)
         If LocalizarDadosPorTag(Me.Controls, "TBL_MODALIDADE_APLICACAO", "CD_ID", codigoModalidade) Then
+            ReDim Vetor_Dados_Anterior(0)
             ControlarBotoes(LOCALIZAR_REGISTRO)
             codigoAtual = Me.edCodigo.Text
             ' The filter is built from the code, e.g. code 5 gives " CD_ID = 5".
@@ -390,8 +393,9 @@ Public Class FrmModalidadeAplicacao
                         ' the stored values.
                         Vetor_Dados_Atual = Carrega_Vetor_Dados_Tela(Me)
 
-                        ' Vetor_Dados_Anterior starts with one element, so the first snapshot
-                        ' after opening only sets the baseline. A before/after pair goes to
+                        ' Vetor_Dados_Anterior starts with one element, and Localizar resets it
+                        ' to one, so the first snapshot after opening or loading a record only
+                        ' sets the baseline. A before/after pair goes to
                         ' Grava_Vetor_Dados_Tela only once an earlier snapshot with more than one
                         ' element exists.
                         If Vetor_Dados_Anterior.Length > 1 Then
@@ -537,6 +541,7 @@ Public Class FrmModalidadeAplicacao
         ' closes.
         Dim frm As New frmPesquisaPadraoPraticagem(p, 0)
         frm.ShowDialog()
+        frm.Dispose()
 
     End Function
 

@@ -451,6 +451,7 @@ Public Class FrmUnidadeTributavel
         Dim frmPesquisa As New frmPesquisaPadraoPraticagem(ParamPesquisa, 0)
 
         frmPesquisa.ShowDialog()
+        frmPesquisa.Dispose()
 
         ' The chosen code comes back through the shared Variaveis.Codigo_Pesquisado, read after
         ' the modal search closes.
