@@ -160,6 +160,7 @@ Public Class FrmUnidadeTributavel
                 Call Localizar(_codigoAtual)
 
                 BuscarDadosUnidade(txtUnidade, lblUnidade)
+                Return True
             End If
             Return False
         Else
