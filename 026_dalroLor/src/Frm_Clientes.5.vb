@@ -640,7 +640,7 @@ Partial Public Class frm_Clientes
         Catch ex As Exception
 
             'Cancelando Edição
-            TbClientes.CancelUpdate()
+            If TbClientes.State = ObjectStateEnum.adStateOpen AndAlso Not TbClientes.BOF AndAlso Not TbClientes.EOF Then TbClientes.CancelUpdate()
 
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Exit Sub
