@@ -26,7 +26,7 @@ Partial Public Class frm_Contratos_Gestao_Gerar_Nota_Fiscal
             For Each linhaContrato As DataGridViewRow In (From Linha As DataGridViewRow In dgv_Contratos.Rows
                                                   Where CInt(Linha.Cells("CD_CONTRATO").Value) = chr
                                                   Select Linha)
-                Dim valor = linhaContrato.Cells("VL_UNITARIO").Value
+                Dim valor = linhaContrato.Cells("VL_TOTAL").Value
                 Dim codigoServico = linhaContrato.Cells("CD_SERVICO").Value
                 Dim resultado = ValidarSaldoNotaContrato(chr, codigoServico, valor)
                 If resultado Then
@@ -138,11 +138,14 @@ Partial Public Class frm_Contratos_Gestao_Gerar_Nota_Fiscal
 
             Rst_Auxiliar.Close()
 
+            Dim textoObservacoes As String = observacoesDescontos.ToString
             observacoesDescontos.Clear()
-            Return observacoesDescontos.ToString
+            Return textoObservacoes
         Catch ex As Exception
             Trata_Erros(String.Format("{0} {1} Natureza do Evento: {2}", ex.Message, vbNewLine,
                                       System.Reflection.MethodBase.GetCurrentMethod.Name), Me.Name, Nothing)
+        Finally
+            If Rst_Auxiliar.State = ObjectStateEnum.adStateOpen Then Rst_Auxiliar.Close()
         End Try
     End Function
 
