@@ -20,6 +20,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
             ' and the ErrorProvider check then ends the run.
             Entrada = InputBox("Informe a data do Recebimento: ", "Data de Recebimento", txt_DtRecebimento.Text)
             txt_DtRecebimento.Text = Entrada
+            Dim ValorBaixadoAnterior As Double = 0
             ' Each model item runs the whole pass again: validation, confirmation, limit check,
             ' one payment row per title, and the advance settlement. With two items, each title
             ' gets two payment rows, taken in Cd_Item order.
@@ -77,8 +78,8 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
                     End If
                 End If
                 ' These totals are declared inside the item loop with an initializer, so they
-                ' restart at zero for each model item. The user limit below is therefore compared
-                ' with one item's total, not the sum over all items.
+                ' restart at zero for each model item. The user limit below also adds the totals
+                ' of earlier model items, kept in ValorBaixadoAnterior.
                 Dim ValorBaixado As String = CStr(0)
                 Dim ValorDesconto As String = CStr(0)
                 Dim DataEmissao As Boolean = False
@@ -199,7 +200,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
                         ' A limit of zero or less means no limit. A limit of 5000 against a total
                         ' of 6000 stops the run. A non-numeric lookup result throws and ends it.
                         If CDbl(Limite_Baixa) > 0 Then
-                            If CDbl(Limite_Baixa) < CDbl(ValorBaixado) Then
+                            If CDbl(Limite_Baixa) < ValorBaixadoAnterior + CDbl(ValorBaixado) Then
                                 MsgBox("Valor do Recebimento Superior ao Limite Configurado para o Usuário!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                                 Exit Sub
                             End If
@@ -209,12 +210,15 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
                         Application.DoEvents()
                         Limite_Baixa = Busca_Campo_Tabela(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, "VL_MAXIMO_BAIXA_TITULOS_CP", "TBL_USUARIOS", "CD_CODUSUARIO = " & Variaveis.Codigo_Usuario, "", "")
                         If CDbl(Limite_Baixa) > 0 Then
-                            If CDbl(Limite_Baixa) < CDbl(ValorBaixado) Then
+                            If CDbl(Limite_Baixa) < ValorBaixadoAnterior + CDbl(ValorBaixado) Then
                                 MsgBox("Valor do Pagamento Superior ao Limite Configurado para o Usuário!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                                 Exit Sub
                             End If
                         End If
                 End Select
+                If X_Modelo_Baixa_Titulo Then
+                    ValorBaixadoAnterior = ValorBaixadoAnterior + CDbl(ValorBaixado)
+                End If
                 ' One instance is reused for every row and every model item. Fields not set by a
                 ' branch keep whatever the last assignment left.
                 Dim CentroCustobaixa As Centro_Custo_Baixa = New Centro_Custo_Baixa
@@ -297,9 +301,10 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
                                         ValorDesconto = CStr(CDbl(dgv_Titulos.Rows(i).Cells("VL_SALDO_TOTAL").Value) * (CDbl(dgv_Titulos.Rows(i).Cells("PR_DESCONTO_CONVENIO_ENTIDADE").Value) / 100))
                                     End If
                                     ' The stored discount is the grid discount plus the agreement
-                                    ' discount. VL_DESCONTO 3 with VL_SALDO_TOTAL 200 at 5% stores
-                                    ' 13.
-                                    .Fields.Item("VL_DESCONTO").Value = CDbl(dgv_Titulos.Rows(i).Cells("VL_DESCONTO").Value) + CDbl(ValorDesconto)
+                                    ' discount, scaled by this model item's Nr_Percentual.
+                                    ' VL_DESCONTO 3 with VL_SALDO_TOTAL 200 at 5% gives 13, and a
+                                    ' 50% item stores 6.50.
+                                    .Fields.Item("VL_DESCONTO").Value = Math.Round((CDbl(dgv_Titulos.Rows(i).Cells("VL_DESCONTO").Value) + CDbl(ValorDesconto)) * (ModelBx.Nr_Percentual / 100), 2)
                                     ' ---------------------------------- JUROS E MULTA E DECRESCIMO ----------------------------------
                                     Dim vl_desc As Double = 0
                                     Dim vl_multa As Double = 0
@@ -456,7 +461,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
                                     End If
                                     .Fields.Item("NR_PARCELA").Value = dgv_Titulos.Rows(i).Cells("NR_PARCELA").Value
                                     .Fields.Item("VL_PAGAMENTO").Value = ModeloBaixa.ItemAtual.Vl_ABaixar
-                                    .Fields.Item("VL_DESCONTO").Value = dgv_Titulos.Rows(i).Cells("VL_DESCONTO").Value
+                                    .Fields.Item("VL_DESCONTO").Value = Math.Round(ToDouble(dgv_Titulos.Rows(i).Cells("VL_DESCONTO").Value.ToString, 0) * (ModelBx.Nr_Percentual / 100), 2)
                                     ' ---------------------------------- JUROS E MULTA E DECRESCIMO ----------------------------------
                                     Dim vl_desc As Double = 0
                                     Dim vl_multa As Double = 0
