@@ -336,8 +336,8 @@ Partial Public Class frm_Financeiro_Conta_Corrente_Transferencias
                                           "            DS_REFERENTE, X_ADTO_FUNCIONARIO)" & _
                                           "VALUES                                (" & _
                                           txt_Entidade.Text & ", " & _
-                                          txt_Conta_Corrente_Entrada.Text & ", " & _
                                           txt_Conta_Corrente_Saida.Text & ", " & _
+                                          txt_Conta_Corrente_Entrada.Text & ", " & _
                                           Variaveis.Codigo_Empresa & ", " & _
                                           Variaveis.Codigo_Filial & ", " & _
                                           Replace(CDbl(txt_VlTransferencia.Text), ",", ".") & ", " & _
@@ -580,7 +580,7 @@ Partial Public Class frm_Financeiro_Conta_Corrente_Transferencias
                                           "       DT_CADASTRO, " & _
                                           "CD_USUARIOAT    , " & _
                                           "X_BAIXADO)" & _
-                                          String.Format("VALUES                                     ({0}, {1}, {2}, {3}, '{4}' , {5},    {6}, '{7}',GETDATE(),   {8},0)", {txt_Entidade.Text, Variaveis.Codigo_Empresa, Variaveis.Codigo_Filial, Replace(CDbl(txt_VlTransferencia.Text), ",", "."), CStr(CDate(txt_DtLancamento.Text)), txt_Codigo.Text, txt_Conta_Corrente_Entrada.Text, txtChaveAcesso.Text.Replace("'", "''"), Variaveis.Codigo_Usuario}))
+                                          String.Format("VALUES                                     ({0}, {1}, {2}, {3}, '{4}' , {5},    {6}, '{7}',GETDATE(),   {8},0)", {txt_Entidade.Text, Variaveis.Codigo_Empresa, Variaveis.Codigo_Filial, Replace(CDbl(txt_VlTransferencia.Text), ",", "."), Format(CDate(txt_DtLancamento.Text), "yyyyMMdd"), txt_Codigo.Text, txt_Conta_Corrente_Entrada.Text, txtChaveAcesso.Text.Replace("'", "''"), Variaveis.Codigo_Usuario}))
             End If
 
             If Variaveis.X_WebService = True Then
@@ -609,7 +609,7 @@ Partial Public Class frm_Financeiro_Conta_Corrente_Transferencias
                 End If
             End If
         Catch ex As Exception
-            TbTransferencias.CancelUpdate()
+            If TbTransferencias.State = 1 Then TbTransferencias.CancelUpdate()
 
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
