@@ -487,9 +487,9 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
                     e.Cancel = True
                 Else
                     ' An end date before the start date only shows an error icon. Cancel is not
-                    ' set, so focus can still leave the field. If the start date is empty, CDate
-                    ' throws and the Catch below reports it.
-                    If CDate(txt_DtFinal.Text) < CDate(txt_DtInicial.Text) Then
+                    ' set, so focus can still leave the field. If the start date is not a date,
+                    ' no comparison is made and the error icons are cleared.
+                    If IsDate(txt_DtInicial.Text) AndAlso CDate(txt_DtFinal.Text) < CDate(txt_DtInicial.Text) Then
                         Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_DtFinal, "A Data Final deve ser Maior que a Data Inicial.", ErrorIconAlignment.MiddleLeft)
                     Else
                         Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_DtInicial, "", ErrorIconAlignment.MiddleLeft)
