@@ -50,7 +50,7 @@ Partial Public Class frm_Historico_Materiais
                 ' BETWEEN compares them as strings that sort like dates, and any time of day is
                 ' dropped. A row stamped late on the final day still falls inside the range. The
                 ' range is applied only when the final date box holds a date.
-                _Where &= " AND (CONVERT(VARCHAR, DT_ENTRADA, 23) BETWEEN CONVERT(VARCHAR, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
+                _Where &= " AND (CONVERT(VARCHAR, DT_ENTRADA, 23) BETWEEN CONVERT(VARCHAR, '" & Format(If(IsDate(txt_DtInicial.Text), CDate(txt_DtInicial.Text), Date.MinValue), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
             'Filtra por Numero de Serie
@@ -93,6 +93,8 @@ Partial Public Class frm_Historico_Materiais
             'Informa Status para o Usuario
             frm_Principal.st_Status.Text = "Pronto."
         Catch _Erro As Exception
+            Procedures.Loading_Fim(False)
+            frm_Principal.st_Status.Text = "Pronto."
             ' The method name is added to the message so the report shows which search failed.
             Call Procedures.Trata_Erros(_Erro.Message & vbNewLine & _
                                         "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, _
@@ -135,7 +137,7 @@ Partial Public Class frm_Historico_Materiais
             'Filtra Data Final
             If IsDate(txt_DtFinal.Text) Then
                 ' Orders are filtered on their emission date, while consumption uses DT_ENTRADA.
-                _Where &= " AND (CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
+                _Where &= " AND (CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Format(If(IsDate(txt_DtInicial.Text), CDate(txt_DtInicial.Text), Date.MinValue), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
             'Filtra por Numero de Serie
@@ -185,6 +187,8 @@ Partial Public Class frm_Historico_Materiais
             'Informa Status para o Usuario
             frm_Principal.st_Status.Text = "Pronto."
         Catch _Erro As Exception
+            Procedures.Loading_Fim(False)
+            frm_Principal.st_Status.Text = "Pronto."
             Call Procedures.Trata_Erros(_Erro.Message & vbNewLine & _
                                         "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, _
                                         Me.Name, _
@@ -226,7 +230,7 @@ Partial Public Class frm_Historico_Materiais
 
             'Filtra Data Final
             If IsDate(txt_DtFinal.Text) Then
-                _Where &= " AND (CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
+                _Where &= " AND (CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Format(If(IsDate(txt_DtInicial.Text), CDate(txt_DtInicial.Text), Date.MinValue), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
             'Filtra Status
@@ -271,6 +275,8 @@ Partial Public Class frm_Historico_Materiais
             'Informa Status para o Usuario
             frm_Principal.st_Status.Text = "Pronto."
         Catch _Erro As Exception
+            Procedures.Loading_Fim(False)
+            frm_Principal.st_Status.Text = "Pronto."
             Call Procedures.Trata_Erros(_Erro.Message & vbNewLine & _
                                         "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, _
                                         Me.Name, _
@@ -321,7 +327,7 @@ Partial Public Class frm_Historico_Materiais
 
             'Filtra Data Final
             If IsDate(txt_DtFinal.Text) Then
-                _Where &= " AND (CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
+                _Where &= " AND (CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Format(If(IsDate(txt_DtInicial.Text), CDate(txt_DtInicial.Text), Date.MinValue), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
             'compartilhamento entre filiais
@@ -362,6 +368,8 @@ Partial Public Class frm_Historico_Materiais
             'Informa Status para o Usuario
             frm_Principal.st_Status.Text = "Pronto."
         Catch _Erro As Exception
+            Procedures.Loading_Fim(False)
+            frm_Principal.st_Status.Text = "Pronto."
             Call Procedures.Trata_Erros(_Erro.Message & vbNewLine & _
                                         "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, _
                                         Me.Name, _
@@ -403,7 +411,7 @@ Partial Public Class frm_Historico_Materiais
 
             'Filtra Data Final
             If IsDate(txt_DtFinal.Text) Then
-                _Where &= " AND (CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
+                _Where &= " AND (CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Format(If(IsDate(txt_DtInicial.Text), CDate(txt_DtInicial.Text), Date.MinValue), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
 
@@ -440,6 +448,8 @@ Partial Public Class frm_Historico_Materiais
             'Informa Status para o Usuario
             frm_Principal.st_Status.Text = "Pronto."
         Catch _Erro As Exception
+            Procedures.Loading_Fim(False)
+            frm_Principal.st_Status.Text = "Pronto."
             Call Procedures.Trata_Erros(_Erro.Message & vbNewLine & _
                                         "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, _
                                         Me.Name, _
@@ -483,7 +493,7 @@ Partial Public Class frm_Historico_Materiais
 
             'Filtra Data Final
             If IsDate(txt_DtFinal.Text) Then
-                _Where &= " AND (CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
+                _Where &= " AND (CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Format(If(IsDate(txt_DtInicial.Text), CDate(txt_DtInicial.Text), Date.MinValue), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
             'Filtra por Numero de Serie
@@ -519,6 +529,8 @@ Partial Public Class frm_Historico_Materiais
             'Informa Status para o Usuario
             frm_Principal.st_Status.Text = "Pronto."
         Catch _Erro As Exception
+            Procedures.Loading_Fim(False)
+            frm_Principal.st_Status.Text = "Pronto."
             Call Procedures.Trata_Erros(_Erro.Message & vbNewLine & _
                                         "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, _
                                         Me.Name, _
@@ -560,7 +572,7 @@ Partial Public Class frm_Historico_Materiais
 
             'Filtra Data Final
             If IsDate(txt_DtFinal.Text) Then
-                _Where &= " AND (CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
+                _Where &= " AND (CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Format(If(IsDate(txt_DtInicial.Text), CDate(txt_DtInicial.Text), Date.MinValue), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
             'Define Auto Incrementar
@@ -593,6 +605,8 @@ Partial Public Class frm_Historico_Materiais
             'Informa Status para o Usuario
             frm_Principal.st_Status.Text = "Pronto."
         Catch _Erro As Exception
+            Procedures.Loading_Fim(False)
+            frm_Principal.st_Status.Text = "Pronto."
             Call Procedures.Trata_Erros(_Erro.Message & vbNewLine & _
                                         "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, _
                                         Me.Name, _

@@ -42,9 +42,8 @@ Partial Public Class frm_Historico_Materiais
                 ' Style 23 turns DT_EMISSAO into yyyy-mm-dd text with the time dropped, and both
                 ' bounds use the same text form. BETWEEN is inclusive, so records on the first and
                 ' last day are kept whatever their time. This filter is added only when the final
-                ' date is valid. An invalid initial date then makes CDate throw, and the Catch
-                ' reports it.
-                ls_Complemento = ls_Complemento & " AND " & "(CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
+                ' date is valid. An initial date that is not a date gives no lower bound.
+                ls_Complemento = ls_Complemento & " AND " & "(CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Format(If(IsDate(txt_DtInicial.Text), CDate(txt_DtInicial.Text), Date.MinValue), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
             '-------------------------
@@ -76,6 +75,8 @@ Partial Public Class frm_Historico_Materiais
 
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
+            Procedures.Loading_Fim(False)
+            frm_Principal.st_Status.Text = "Pronto."
             ' The method name is added so the error report shows which search failed.
             Procedures.Trata_Erros(ex.Message + ControlChars.CrLf + "Natureza do Evento: " + System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
@@ -112,7 +113,7 @@ Partial Public Class frm_Historico_Materiais
             End If
 
             If IsDate(txt_DtFinal.Text) Then
-                ls_Complemento = ls_Complemento & " AND " & "(CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
+                ls_Complemento = ls_Complemento & " AND " & "(CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Format(If(IsDate(txt_DtInicial.Text), CDate(txt_DtInicial.Text), Date.MinValue), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
             '-------------------------
@@ -154,6 +155,8 @@ Partial Public Class frm_Historico_Materiais
 
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
+            Procedures.Loading_Fim(False)
+            frm_Principal.st_Status.Text = "Pronto."
             Procedures.Trata_Erros(ex.Message + ControlChars.CrLf + "Natureza do Evento: " + System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
 
@@ -182,7 +185,7 @@ Partial Public Class frm_Historico_Materiais
         End If
 
         If IsDate(txt_DtFinal.Text) Then
-            sb.Append(String.Format("AND (CONVERT(VARCHAR, ESTOQUE.DT_LANCAMENTO, 23) BETWEEN CONVERT(VARCHAR, '{0}', 102) AND CONVERT(VARCHAR, '{1}', 102)) ", Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd"), Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd")))
+            sb.Append(String.Format("AND (CONVERT(VARCHAR, ESTOQUE.DT_LANCAMENTO, 23) BETWEEN CONVERT(VARCHAR, '{0}', 102) AND CONVERT(VARCHAR, '{1}', 102)) ", Format(If(IsDate(txt_DtInicial.Text), CDate(txt_DtInicial.Text), Date.MinValue), "yyyy-MM-dd"), Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd")))
         End If
 
         If IsNumeric(txt_Produto.Text) Then
@@ -240,7 +243,7 @@ Partial Public Class frm_Historico_Materiais
             End If
 
             If IsDate(txt_DtFinal.Text) Then
-                ls_Complemento = ls_Complemento & " AND " & "(CONVERT(VARCHAR, DT_ATUALIZACAO, 112) BETWEEN CONVERT(VARCHAR, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
+                ls_Complemento = ls_Complemento & " AND " & "(CONVERT(VARCHAR, DT_ATUALIZACAO, 112) BETWEEN CONVERT(VARCHAR, '" & Format(If(IsDate(txt_DtInicial.Text), CDate(txt_DtInicial.Text), Date.MinValue), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
             '-------------------------
@@ -274,6 +277,8 @@ Partial Public Class frm_Historico_Materiais
 
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
+            Procedures.Loading_Fim(False)
+            frm_Principal.st_Status.Text = "Pronto."
             Procedures.Trata_Erros(ex.Message + ControlChars.CrLf + "Natureza do Evento: " + System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
 
@@ -309,7 +314,7 @@ Partial Public Class frm_Historico_Materiais
             End If
 
             If IsDate(txt_DtFinal.Text) Then
-                ls_Complemento = ls_Complemento & " AND " & "(CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
+                ls_Complemento = ls_Complemento & " AND " & "(CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Format(If(IsDate(txt_DtInicial.Text), CDate(txt_DtInicial.Text), Date.MinValue), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
             ' A status of zero means no status filter.
@@ -342,6 +347,8 @@ Partial Public Class frm_Historico_Materiais
 
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
+            Procedures.Loading_Fim(False)
+            frm_Principal.st_Status.Text = "Pronto."
             Procedures.Trata_Erros(ex.Message + ControlChars.CrLf + "Natureza do Evento: " + System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
 
@@ -376,7 +383,7 @@ Partial Public Class frm_Historico_Materiais
             End If
 
             If IsDate(txt_DtFinal.Text) Then
-                ls_Complemento = ls_Complemento & " AND " & "(CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
+                ls_Complemento = ls_Complemento & " AND " & "(CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Format(If(IsDate(txt_DtInicial.Text), CDate(txt_DtInicial.Text), Date.MinValue), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
             'Apenas itens que nao foram excluídos
@@ -402,6 +409,8 @@ Partial Public Class frm_Historico_Materiais
 
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
+            Procedures.Loading_Fim(False)
+            frm_Principal.st_Status.Text = "Pronto."
             Procedures.Trata_Erros(ex.Message + ControlChars.CrLf + "Natureza do Evento: " + System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
 
@@ -436,7 +445,7 @@ Partial Public Class frm_Historico_Materiais
             End If
 
             If IsDate(txt_DtFinal.Text) Then
-                ls_Complemento = ls_Complemento & " AND " & "(CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
+                ls_Complemento = ls_Complemento & " AND " & "(CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Format(If(IsDate(txt_DtInicial.Text), CDate(txt_DtInicial.Text), Date.MinValue), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
             Dim lo_Cmd As New ADODB.RecordsetClass
@@ -455,6 +464,8 @@ Partial Public Class frm_Historico_Materiais
 
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
+            Procedures.Loading_Fim(False)
+            frm_Principal.st_Status.Text = "Pronto."
             Procedures.Trata_Erros(ex.Message + ControlChars.CrLf + "Natureza do Evento: " + System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
 
@@ -491,7 +502,7 @@ Partial Public Class frm_Historico_Materiais
 
 
             If IsDate(txt_DtFinal.Text) Then
-                ls_Complemento = ls_Complemento & " AND " & "(CONVERT(VARCHAR, DT_ENTRADA, 23) BETWEEN CONVERT(VARCHAR, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
+                ls_Complemento = ls_Complemento & " AND " & "(CONVERT(VARCHAR, DT_ENTRADA, 23) BETWEEN CONVERT(VARCHAR, '" & Format(If(IsDate(txt_DtInicial.Text), CDate(txt_DtInicial.Text), Date.MinValue), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
             '-------------------------
@@ -521,6 +532,8 @@ Partial Public Class frm_Historico_Materiais
 
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
+            Procedures.Loading_Fim(False)
+            frm_Principal.st_Status.Text = "Pronto."
             Procedures.Trata_Erros(ex.Message + ControlChars.CrLf + "Natureza do Evento: " + System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
 

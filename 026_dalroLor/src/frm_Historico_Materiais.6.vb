@@ -48,7 +48,7 @@ Partial Public Class frm_Historico_Materiais
                 ' Both dates become yyyy-MM-dd, the same text form style 23 gives DT_EMISSAO. That
                 ' way BETWEEN compares strings in date order and includes both end days. Example:
                 ' '2024-01-01' to '2024-01-31' covers all of January.
-                ls_Sql += " AND (CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND " & "CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
+                ls_Sql += " AND (CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Format(If(IsDate(txt_DtInicial.Text), CDate(txt_DtInicial.Text), Date.MinValue), "yyyy-MM-dd") & "', 102) AND " & "CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
 
             End If
 
@@ -81,6 +81,8 @@ Partial Public Class frm_Historico_Materiais
             frm_Principal.st_Status.Text = "Pronto."
 
         Catch ex As Exception
+            Procedures.Loading_Fim(False)
+            frm_Principal.st_Status.Text = "Pronto."
 
             ' Adds the method name so the error message shows which search failed.
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
@@ -146,6 +148,8 @@ Partial Public Class frm_Historico_Materiais
             frm_Principal.st_Status.Text = "Pronto."
 
         Catch ex As Exception
+            Procedures.Loading_Fim(False)
+            frm_Principal.st_Status.Text = "Pronto."
 
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 

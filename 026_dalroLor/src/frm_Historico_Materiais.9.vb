@@ -55,6 +55,8 @@ Partial Public Class frm_Historico_Materiais
             If txt_Produto.Enabled Then txt_Produto.Focus()
 
         Catch Ex As Exception
+            Loading_Fim(False)
+            frm_Principal.st_Status.Text = "Pronto."
             ' The error is reported with this method's name so its source can be traced.
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
         End Try
