@@ -30,13 +30,13 @@ Partial Public Class frm_Importar_Cupom
             ' In VB a string compared with Nothing is compared with "", so an empty valorPadrao
             ' counts as no default and the result is NULL.
             If valorPadrao <> Nothing Then
-                Return String.Format("'{0}'", valorPadrao)
+                Return String.Format("'{0}'", valorPadrao.Replace("'", "''"))
             Else
                 Return "NULL"
             End If
         End If
 
-        Return String.Format("'{0}'", valorEntrada)
+        Return String.Format("'{0}'", valorEntrada.Replace("'", "''"))
     End Function
 
     Private Function ObterInformacaoAdicionalLoteNfe(codigoLoteItemCupom) As String
