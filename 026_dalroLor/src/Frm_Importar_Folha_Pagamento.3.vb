@@ -4,6 +4,7 @@ Partial Public Class frm_Importar_Folha_Pagamento
     Inherits Form
 
     Private Sub Importar_Folha()
+        Dim Rst As ADODB.Recordset = Nothing
         Try
             Dim ln_Faz_Desdobramento As Boolean = False
 
@@ -110,7 +111,7 @@ Partial Public Class frm_Importar_Folha_Pagamento
 
             frm_Principal.st_Status.Text = "Aguarde... Carregando Configuracoes Importação Folha."
             Application.DoEvents()
-            Dim Rst As New ADODB.Recordset
+            Rst = New ADODB.Recordset
             Dim Str_Sql As String = ""
 
             With Rst
@@ -133,6 +134,7 @@ Partial Public Class frm_Importar_Folha_Pagamento
                     If .RecordCount > 0 Then
                         If Not IsNumeric(.Fields("CD_CARTEIRA").Value) Then
                             Call Transacao_Cancelar(Me)
+                            Call Loading_Fim(False)
                             MsgBox("Carteira não configurada!" & vbCrLf &
                                "Verifique as Configurações para Importação de Folha de Pagamento." & vbCrLf &
                                "[Menu / Financeiro / Importações / Folha de Pagamento - Configurações]", vbExclamation, My.Application.Info.Title)
@@ -143,6 +145,7 @@ Partial Public Class frm_Importar_Folha_Pagamento
 
                         If IsNumeric(.Fields("CD_FORMA_PAGAMENTO").Value) = False Then
                             Call Transacao_Cancelar(Me)
+                            Call Loading_Fim(False)
                             MsgBox("Forma de Pagamento não configurada!" & vbCrLf &
                                "Verifique as Configurações para Importação de Folha de Pagamento." & vbCrLf &
                                "[Menu / Financeiro / Importações / Folha de Pagamento - Configurações]", vbExclamation, My.Application.Info.Title)
@@ -152,6 +155,7 @@ Partial Public Class frm_Importar_Folha_Pagamento
                         End If
                     Else
                         Call Transacao_Cancelar(Me)
+                        Call Loading_Fim(False)
                         MsgBox("Configurações de Folha de Pagamento não Configurada!" & vbCrLf &
                                "[Menu / Financeiro / Importações / Folha de Pagamento - Configurações]", vbExclamation, My.Application.Info.Title)
                         .Close()
@@ -163,6 +167,9 @@ Partial Public Class frm_Importar_Folha_Pagamento
                 frm_Principal.st_Status.Text = "Aguarde... Importando Dados."
 
                 If Transacao_Iniciar(Me) = False Then
+                    .Close()
+                    Rst = Nothing
+                    Call Loading_Fim(False)
                     Exit Sub
                 End If
 
@@ -253,7 +260,7 @@ Partial Public Class frm_Importar_Folha_Pagamento
                                        & "CD_CENTRO_CUSTO, " _
                                        & "'" & Format(CDate(ls_DtVencimento), "yyMMdd") & "', " _
                                        & "'" & Replace(txt_DtCompetencia.Text, "'", "''") & "', " _
-                                       & "(VL_CUSTO / " & Replace(CStr(ln_Saldo), ",", ".") & ") * 100, " _
+                                       & If(ln_Saldo = 0, "0, ", "(VL_CUSTO / " & Replace(CStr(ln_Saldo), ",", ".") & ") * 100, ") _
                                        & "VL_CUSTO, " _
                                        & "GETDATE(), " _
                                        & "     GETDATE(), " _
@@ -397,7 +404,7 @@ Partial Public Class frm_Importar_Folha_Pagamento
                                        & "CD_CENTRO_CUSTO, " _
                                        & "'" & Format(CDate(ls_DtVencimento), "yyMMdd") & "', " _
                                        & "'" & Replace(txt_DtCompetencia.Text, "'", "''") & "', " _
-                                       & "(VL_CUSTO / " & Replace(CStr(ln_Saldo), ",", ".") & ") * 100, " _
+                                       & If(ln_Saldo = 0, "0, ", "(VL_CUSTO / " & Replace(CStr(ln_Saldo), ",", ".") & ") * 100, ") _
                                        & "VL_CUSTO, " _
                                        & "GETDATE(), " _
                                        & "     GETDATE(), " _
@@ -437,7 +444,7 @@ Partial Public Class frm_Importar_Folha_Pagamento
                                        & "CD_CENTRO_CUSTO, " _
                                        & "'" & Format(CDate(ls_DtVencimento), "yyMMdd") & "', " _
                                        & "'" & Replace(txt_DtCompetencia.Text, "'", "''") & "', " _
-                                       & "(VL_CUSTO / " & Replace(CStr(ln_Saldo), ",", ".") & ") * 100, " _
+                                       & If(ln_Saldo = 0, "0, ", "(VL_CUSTO / " & Replace(CStr(ln_Saldo), ",", ".") & ") * 100, ") _
                                        & "VL_CUSTO, " _
                                        & "GETDATE(), " _
                                        & "     GETDATE(), " _
@@ -549,6 +556,8 @@ Partial Public Class frm_Importar_Folha_Pagamento
             Catch
 
             End Try
+            Call Loading_Fim(False)
+            If Rst IsNot Nothing AndAlso (Rst.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then Rst.Close()
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
