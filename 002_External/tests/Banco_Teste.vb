@@ -40,6 +40,11 @@ Public NotInheritable Class Banco_Teste
         Cn.Execute("CREATE TABLE dbo.TBL_TECLAS_USUARIO (CD_USUARIO INTEGER PRIMARY KEY, CD_NOVO INTEGER, CD_EDITAR INTEGER, CD_EXCLUIR INTEGER, " &
                    "CD_PESQUISAR INTEGER, CD_IMPRIMIR INTEGER, CD_SALVAR INTEGER, CD_CANCELAR INTEGER, CD_AJUDA INTEGER, CD_INFOTAB INTEGER, " &
                    "CD_SAIR INTEGER, CD_CAMPO_PESQ INTEGER)")
+        ' X_VISIVEL is a bit on SQL Server, which ADO reads as a Boolean; a one-character text takes the
+        ' code's 1 and 0 alike and reads back as "1", which the code's "= True" also accepts.
+        Dim Colunas = "CD_CODUSUARIO INTEGER, CD_INDICE_COLUNA INTEGER, DS_FORM_PESQUISA VARCHAR(100), DS_COLUNA VARCHAR(100), " &
+                      "DS_COLUNA_DATA_PROPERTY VARCHAR(100), X_VISIVEL VARCHAR(1), NR_COLUNAS INTEGER, DS_COLUNA_HEADER VARCHAR(100)"
+        Cn.Execute("CREATE TABLE dbo.TBL_CONFIGURACOES_GRID (" & Colunas & ", DS_NOME_GRID VARCHAR(100))")
     End Sub
 
     ''' <summary>The first value of a query, for the tests' own checks.</summary>

@@ -21,11 +21,20 @@ Public Class PermissoesTests
             .Codigo_Filial_Principal = 1,
             .Codigo_Usuario_Principal = Cod_Usuario,
             .ErrorProvider_Principal = New ErrorProvider,
-            .img_Menus_Principal = New ImageList,
+            .img_Menus_Principal = Imagens_Menu(),
             .Cod_Grupo_Usuario_Principal = Cod_Grupo}
         Sessao.Conectar(False)
         Pai.Show()
     End Sub
+
+    ''' <summary>The host's menu images, as many as the toolbar buttons read (up to 113).</summary>
+    Friend Shared Function Imagens_Menu() As ImageList
+        Dim Lista As New ImageList
+        For i = 0 To 113
+            Lista.Images.Add(New Drawing.Bitmap(1, 1))
+        Next
+        Return Lista
+    End Function
 
     Private Function Cadastra_Tela(Nome As String) As Long
         Banco.Cn.Execute("INSERT INTO dbo.TBL_FORMULARIOS (CD_MODULO, DS_FORMULARIO, DS_NOMEFORM) VALUES (7, 'Tela', '" & Nome & "')")
@@ -106,6 +115,30 @@ Public Class PermissoesTests
                                           " AND X_ACESSO = 1 AND X_VISUALIZAR = 1 AND X_EXCLUIR = 1 AND X_ALTERAR = 1 AND X_INCLUIR = 1")))
         Assert.Same(Pai, Tela.MdiParent)
         Assert.Equal("Clientes", Tela.Text)
+        Tela.Dispose()
+    End Sub
+
+    <FactBanco>
+    Public Sub Tela_Reaberta_Mostra_um_Botao_de_Cada_Configuracao()
+        Conecta(9)
+        ' One of the screens that get the grid-column button, with a toolbar and a grid.
+        Dim Tela As New Form With {.Name = "frm_Pedidos_Itens", .Text = "Itens"}
+        Dim Barra As New ToolStrip
+        Barra.Items.Add(New ToolStripButton With {.Name = "btn_Novo"})
+        Dim Grade As New DataGridView With {.Name = "dgv_Itens"}
+        Grade.Columns.Add("CD_MATERIAL", "Material")
+        Tela.Controls.AddRange({Grade, Barra})
+        Dim Cod_Form = Cadastra_Tela(Tela.Name)
+        Banco.Cn.Execute("INSERT INTO dbo.TBL_USUARIOS_PERMISSOES (CD_CODUSUARIO, CD_FORMULARIO, X_ACESSO, X_INCLUIR, X_ALTERAR, X_EXCLUIR) VALUES (9, " & Cod_Form & ", 1, 1, 1, 1)")
+
+        Using Dialogos As New Fecha_Dialogos
+            Procedures.CentraMDIFilho(Pai, Tela, 7)
+            Procedures.CentraMDIFilho(Pai, Tela, 7)
+            Assert.Empty(Dialogos.Textos)
+        End Using
+
+        Assert.True(Tela.Visible)
+        Assert.Equal({"btn_Novo", "btn_Configura_Coluna_Grid", "btn_Configura_Campos"}, Barra.Items.Cast(Of ToolStripItem).Select(Function(i) i.Name).ToArray())
         Tela.Dispose()
     End Sub
 
