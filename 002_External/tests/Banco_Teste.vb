@@ -45,6 +45,7 @@ Public NotInheritable Class Banco_Teste
         Dim Colunas = "CD_CODUSUARIO INTEGER, CD_INDICE_COLUNA INTEGER, DS_FORM_PESQUISA VARCHAR(100), DS_COLUNA VARCHAR(100), " &
                       "DS_COLUNA_DATA_PROPERTY VARCHAR(100), X_VISIVEL VARCHAR(1), NR_COLUNAS INTEGER, DS_COLUNA_HEADER VARCHAR(100)"
         Cn.Execute("CREATE TABLE dbo.TBL_CONFIGURACOES_GRID (" & Colunas & ", DS_NOME_GRID VARCHAR(100))")
+        Cn.Execute("CREATE TABLE dbo.TBL_CONFIGURACOES_PESQUISAS (" & Colunas & ")")
     End Sub
 
     ''' <summary>The first value of a query, for the tests' own checks.</summary>
