@@ -195,4 +195,58 @@ Public Class AtualizadorTests
         Assert.Equal({Global.nAtualizador.My.Resources.A_Menssagem_0021, Global.nAtualizador.My.Resources.A_Menssagem_0037}, Mensagens)
     End Sub
 
+    ' Clicks the button and answers its message boxes: Yes to the question, OK to the others.
+    Private Shared Sub Clicar_Respondendo(Botao As Button)
+        Using Resposta As New Timer With {.Interval = 100}
+            AddHandler Resposta.Tick, Sub()
+                                          For Each Caixa As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                              If Caixa.Modal Then Caixa.DialogResult = If(Caixa.Controls.Cast(Of Control)().Any(Function(c) TypeOf c Is Button AndAlso c.Text.Contains("Yes") OrElse c.Text.Contains("Sim")), DialogResult.Yes, DialogResult.OK)
+                                          Next
+                                      End Sub
+            Resposta.Start()
+            Botao.PerformClick()
+        End Using
+    End Sub
+
+    <Theory>
+    <InlineData(True)>
+    <InlineData(False)>
+    Public Sub Application_server_update_that_cannot_download_keeps_the_installed_executable(Proxy_Sem_Servidor As Boolean)
+        Directory.CreateDirectory(_cliente)
+        File.WriteAllText(Path.Combine(_cliente, "nMivorio.exe"), "versao instalada")
+        ' The server holds no nMivorioUpgrade.exe; with the proxy checked its server is left blank.
+        Using Servidor As New UpdateServer.UpdateServer
+            Configurar(Servidor.BaseUrl)
+            Using Tela As New frm_Principal
+                Tela.Show()
+                Tela.btn_Avancar.PerformClick()
+                Tela.X_Proxy.Checked = Proxy_Sem_Servidor
+                Clicar_Respondendo(Tela.btn_Ultima_Versao_Servidor_Aplicacao)
+            End Using
+        End Using
+
+        Assert.Equal("versao instalada", File.ReadAllText(Path.Combine(_cliente, "nMivorio.exe")))
+    End Sub
+
+    <Fact>
+    Public Sub Application_server_update_from_the_local_network_copies_it_and_gives_the_controls_back()
+        File.WriteAllText(Path.Combine(_origem, "nMivorio.exe"), "versao nova")
+        Configurar(_origem & "\")
+        Directory.CreateDirectory(_cliente)
+
+        Using Tela As New frm_Principal
+            Tela.X_Rede_Local.Checked = True
+            Tela.Show()
+            Tela.btn_Avancar.PerformClick()
+            Clicar_Respondendo(Tela.btn_Ultima_Versao_Servidor_Aplicacao)
+
+            Assert.True(Tela.btn_Avancar.Enabled)
+            Assert.True(Tela.btn_Voltar.Enabled)
+            Assert.True(Tela.btn_Cancelar.Enabled)
+            Assert.True(Tela.X_Mivorio_Empresarial.Enabled)
+        End Using
+
+        Assert.Equal("versao nova", File.ReadAllText(Path.Combine(_cliente, "nMivorio.exe")))
+    End Sub
+
 End Class
