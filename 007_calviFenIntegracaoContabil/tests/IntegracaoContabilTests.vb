@@ -46,6 +46,20 @@ Public Class IntegracaoContabilTests
     End Sub
 
     <Fact>
+    Public Sub Lote_RemoverTodos_TiraCadaLancamentoDaSuaLista()
+        Dim lote As New LctoCtbQE
+        Dim dobrado = Lancamento(Of DobradoCtbQE)(100D)
+        Dim credito = Lancamento(Of CreditoCtbQE)(30D)
+        lote.AdicionarLancamento(dobrado)
+        lote.AdicionarLancamento(credito)
+        lote.AdicionarLancamento(Lancamento(Of CreditoCtbQE)(7D))
+
+        lote.RemoverTodosLancamentos(New List(Of ILancamentoCtbQE) From {dobrado, credito})
+        Assert.Empty(lote.Dobrados)
+        Assert.Equal(7D, lote.TotalCreditos)
+    End Sub
+
+    <Fact>
     Public Sub LadosDoLancamento_GuardamSoSuaConta()
         Dim credito As New CreditoCtbQE With {.Cd_Conta_Credito = "1.1", .Cd_Conta_Debito = "2.2"}
         Dim debito As New DebitoCtbQE With {.Cd_Conta_Credito = "1.1", .Cd_Conta_Debito = "2.2"}
@@ -77,6 +91,14 @@ Public Class IntegracaoContabilTests
         Assert.Throws(Of Exception)(Function() conta.ObterAbriviacaoConta(Nothing))
         Assert.Equal(1, conta.NaturSaldo)
         Assert.Equal(-1, New PlanoEspecCtaCtbFornecedor().NaturImob)
+    End Sub
+
+    <Fact>
+    Public Sub Erros_GuardamAExcecaoOriginal()
+        Dim ex = Assert.Throws(Of Exception)(Function() New PlanoEspecCtaCtbCliente().ObterAbriviacaoConta(Nothing))
+        Assert.IsType(Of NullReferenceException)(ex.InnerException)
+        ex = Assert.Throws(Of Exception)(Function() New PlanoDeContasQE With {.X_Atributo = "x"}.TipoDeConta)
+        Assert.IsType(Of InvalidCastException)(ex.InnerException)
     End Sub
 
 End Class
