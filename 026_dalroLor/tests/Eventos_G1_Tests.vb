@@ -84,4 +84,73 @@ Public Class Eventos_G1_Tests
         Assert.Contains(Mensagens, Function(m) m = "Rejeição 539: Duplicidade de NF-e")
     End Sub
 
+    <Fact>
+    Public Sub Conferencia_de_entrega_conta_o_produto_linha_a_linha_e_limpa_a_contagem_da_linha()
+        Dim Contagens As New List(Of String)
+        Dim Mensagens = Tela_Teste.Executar(
+            Sub()
+                Tela_Teste.Principal_Sem_Login()
+                ConexaoBd.CnBanco = New ADODB.Connection
+                ConexaoBd.CnBanco.Open(Tela_Teste.Conexao())
+                Tela_Teste.Traduzir_Comandos(ConexaoBd.CnBanco, Function(Sql) Replace(Replace(Sql, " WITH (NOLOCK)", ""), "DBO.", ""))
+                Try
+                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS h35g1_entrega CASCADE")
+                    ConexaoBd.CnBanco.Execute("CREATE SCHEMA h35g1_entrega")
+                    ConexaoBd.CnBanco.Execute("SET search_path TO h35g1_entrega")
+                    ConexaoBd.CnBanco.Execute("CREATE TABLE SEL_MATERIAIS (CD_MATERIAL INT, DS_MATERIAL VARCHAR(40), NR_INDICE_CALCULO_QUANTIDADE_PESO NUMERIC(9,4), CD_CODBARRA VARCHAR(20), " &
+                                              "CD_IDENTIFICACAO VARCHAR(20), X_ATIVO INT, CD_FILIAL_MATERIAL VARCHAR(20))")
+                    ConexaoBd.CnBanco.Execute("INSERT INTO SEL_MATERIAIS VALUES (7, 'PARAFUSO', 0, '789', '', 1, NULL)")
+                    ConexaoBd.CnBanco.Execute("CREATE TABLE TBL_NOTAS_FATURAMENTO_ITENS_CONTROLE_ENTREGA (CD_ID_ITEM INT, NR_DOCUMENTO VARCHAR(10), X_ENTREGUE INT, CD_USUARIO_ENTREGOU INT, DT_ENTREGA TIMESTAMP)")
+                    ' The invoice has the screw on two lines, 2 and 1 units.
+                    ConexaoBd.CnBanco.Execute("CREATE TABLE TMP_NOTAS_FATURAMENTO_ITENS_CONTROLE_ENTREGA (CD_ID INT, CD_LANCAMENTO INT, CD_ORIGEM INT, CD_ITEM INT, CD_ID_ITEM INT, CD_MATERIAL INT, CD_USUARIO INT, " &
+                                              "DS_MATERIAL VARCHAR(40), DS_UNIDADE VARCHAR(5), NR_QUANTIDADE NUMERIC(9,2), NR_QUANTIDADE_COLETOR NUMERIC(9,2) DEFAULT 0, NR_QUANTIDADE_DIFERENCA NUMERIC(9,2), " &
+                                              "VL_UNITARIO NUMERIC(9,2), VL_TOTAL NUMERIC(9,2), X_GERAR INT DEFAULT 0)")
+                    ConexaoBd.CnBanco.Execute("INSERT INTO TMP_NOTAS_FATURAMENTO_ITENS_CONTROLE_ENTREGA (CD_ID, CD_LANCAMENTO, CD_ORIGEM, CD_ITEM, CD_ID_ITEM, CD_MATERIAL, CD_USUARIO, NR_QUANTIDADE, NR_QUANTIDADE_DIFERENCA) " &
+                                              "VALUES (1, 9, 0, 1, 91, 7, 1, 2, 2), (2, 9, 0, 2, 92, 7, 1, 1, 1)")
+                    Variaveis.Codigo_Usuario = 1
+                    Variaveis.Codigo_Filial = 1
+
+                    Using Tela As New frm_Notas_Faturamento_Conferencia_Entrega
+                        Tela.CreateControl()
+                        ' The branch counts the products of the invoice (Load reads it from the user's settings).
+                        GetType(frm_Notas_Faturamento_Conferencia_Entrega).GetField("X_Conferencia", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(Tela, True)
+                        GetType(frm_Notas_Faturamento_Conferencia_Entrega).GetMethod("Carrega_Grid", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Tela, {False})
+                        Dim Produto = Achar(Of TextBox)(Tela, "txt_Produto")
+                        Dim Grade = Achar(Of DataGridView)(Tela, "dgv_Produtos")
+
+                        ' Three screws read one by one fill the two lines (entering the empty field clears txt_DescCampo).
+                        For Leitura As Integer = 1 To 3
+                            Variaveis.txt_DescCampo = ""
+                            Produto.Text = "7"
+                            Levantar(Produto, "OnValidating", New System.ComponentModel.CancelEventArgs)
+                        Next
+                        Contagens.Add(Contagem())
+
+                        ' The first line's clear button clears that line's count.
+                        Dim Primeira = Grade.Rows.Cast(Of DataGridViewRow)().First(Function(Linha) CInt(Linha.Cells("CD_ITEM").Value) = 1).Index
+                        Levantar(Grade, "OnCellContentClick", New DataGridViewCellEventArgs(Grade.Columns("BTN_LIMPAR_QTDC").Index, Primeira))
+                        Contagens.Add(Contagem())
+                    End Using
+                Finally
+                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS h35g1_entrega CASCADE")
+                    ConexaoBd.CnBanco.Close()
+                    Tela_Teste.Definir_Principal(Nothing)
+                End Try
+            End Sub)
+        Assert.Empty(Mensagens)
+        ' Counted and difference of each line.
+        Assert.Equal({"2/0 1/0", "0/2 1/0"}, Contagens.ToArray())
+    End Sub
+
+    Private Shared Function Contagem() As String
+        Dim Linhas As New List(Of String)
+        Dim Rs As ADODB.Recordset = ConexaoBd.CnBanco.Execute("SELECT CAST(NR_QUANTIDADE_COLETOR AS INT) || '/' || CAST(NR_QUANTIDADE_DIFERENCA AS INT) AS DS FROM TMP_NOTAS_FATURAMENTO_ITENS_CONTROLE_ENTREGA ORDER BY CD_ITEM")
+        Do While Not Rs.EOF
+            Linhas.Add(CStr(Rs.Fields("DS").Value))
+            Rs.MoveNext()
+        Loop
+        Rs.Close()
+        Return String.Join(" ", Linhas)
+    End Function
+
 End Class

@@ -74,4 +74,41 @@ Public Class Eventos_G6_Tests
             End Sub)
     End Sub
 
+    <Fact>
+    Public Sub Limite_de_credito_renumera_os_itens_na_ordem_sem_repetir_numero()
+        Dim Itens As New List(Of String)
+        Dim Mensagens = Tela_Teste.Executar(
+            Sub()
+                ConexaoBd.CnBanco = New ADODB.Connection
+                ConexaoBd.CnBanco.Open(Tela_Teste.Conexao())
+                Tela_Teste.Traduzir_Comandos(ConexaoBd.CnBanco, Function(Sql) Replace(Replace(Sql, " WITH (NOLOCK)", ""), "DBO.", ""))
+                Try
+                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS h35g6_limite CASCADE")
+                    ConexaoBd.CnBanco.Execute("CREATE SCHEMA h35g6_limite")
+                    ConexaoBd.CnBanco.Execute("SET search_path TO h35g6_limite")
+                    ' Item 3 of client 5 was deleted; the table gives its rows back as they were written, not by item.
+                    ConexaoBd.CnBanco.Execute("CREATE TABLE TBL_ENTIDADES_LIMITE_CREDITO (CD_ENTIDADE INT, CD_ITEM INT, NR_DOCUMENTO INT)")
+                    ConexaoBd.CnBanco.Execute("INSERT INTO TBL_ENTIDADES_LIMITE_CREDITO VALUES (5, 4, 40), (5, 1, 10), (6, 1, 60), (5, 2, 20)")
+
+                    Using Tela As New frm_Clientes_Limite_Credito
+                        Tela.CreateControl()
+                        Achar(Of TextBox)(Tela, "ed_Entidade").Text = "5"
+                        ' Excluir renumbers the client's items after the delete.
+                        GetType(frm_Clientes_Limite_Credito).GetMethod("Atualiza_Item", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Tela, Nothing)
+                    End Using
+                    Dim Rs As ADODB.Recordset = ConexaoBd.CnBanco.Execute("SELECT CD_ENTIDADE || ':' || CD_ITEM || ':' || NR_DOCUMENTO AS DS FROM TBL_ENTIDADES_LIMITE_CREDITO ORDER BY CD_ENTIDADE, NR_DOCUMENTO")
+                    Do While Not Rs.EOF
+                        Itens.Add(CStr(Rs.Fields("DS").Value))
+                        Rs.MoveNext()
+                    Loop
+                    Rs.Close()
+                Finally
+                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS h35g6_limite CASCADE")
+                    ConexaoBd.CnBanco.Close()
+                End Try
+            End Sub)
+        Assert.Empty(Mensagens)
+        Assert.Equal({"5:1:10", "5:2:20", "5:3:40", "6:1:60"}, Itens.ToArray())
+    End Sub
+
 End Class
