@@ -1,12 +1,13 @@
+Imports System.ComponentModel
 Imports System.Drawing
 Imports System.Reflection
 Imports dalroLor
 
 ''' <summary>
-''' Group G6 (registrations and tax tables): the entity search as a user drives it. Every other G6
-''' screen's handlers name frm_Principal (status bar, error icons), which Mono can't load, so the
-''' entity search is the one whose handlers run here: its field list, its text filter and the legend
-''' colours of the rows read from the database.
+''' Group G6 (registrations and tax tables): the entity search as a user drives it (its field list, its
+''' text filter and the legend colours of the rows read from the database), the save check of a
+''' branch's e-Doc settings, and, with the main window standing without its login
+''' (Tela_Teste.Principal_Sem_Login), the period field of the company's integration settings.
 ''' </summary>
 Public Class Eventos_G6_Tests
 
@@ -109,6 +110,65 @@ Public Class Eventos_G6_Tests
             End Sub)
         Assert.Empty(Mensagens)
         Assert.Equal({"5:1:10", "5:2:20", "5:3:40", "6:1:60"}, Itens.ToArray())
+    End Sub
+
+    ''' <summary>
+    ''' Saving a branch's e-Doc settings: refused where that branch already has settings, not where only another
+    ''' branch has them (that save goes on to ask for the URL left blank). SQL Server's ISNULL stands in the schema.
+    ''' </summary>
+    <Theory>
+    <InlineData("1", "Campo Url obrigatório.")>
+    <InlineData("2", "Já existe um registro com a mesma filial cadastrado, por favor edite o lançamento.")>
+    Public Sub Configuracao_edoc_da_filial_e_recusada_so_onde_a_filial_ja_tem_uma(Filial As String, Mensagem As String)
+        Dim Mensagens = Tela_Teste.Executar(
+            Sub()
+                ConexaoBd.CnBanco = New ADODB.Connection
+                ConexaoBd.CnBanco.Open(Tela_Teste.Conexao())
+                Try
+                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS h26_edoc CASCADE")
+                    ConexaoBd.CnBanco.Execute("CREATE SCHEMA h26_edoc")
+                    ConexaoBd.CnBanco.Execute("SET search_path TO h26_edoc")
+                    ConexaoBd.CnBanco.Execute("CREATE FUNCTION ISNULL(BIGINT, INT) RETURNS INT LANGUAGE SQL AS 'SELECT COALESCE($1, $2)::INT'")
+                    ConexaoBd.CnBanco.Execute("CREATE TABLE TBL_CONFIGURACOES_EDOC_CLIENTES (CD_ID INT, CD_FILIAL INT); INSERT INTO TBL_CONFIGURACOES_EDOC_CLIENTES VALUES (1, 2)")
+                    Using Tela As New frmConfiguracoesEdocClientes
+                        Tela.CreateControl()
+                        Achar(Of TextBox)(Tela, "txtFilial").Text = Filial
+                        Tela.Gravar()
+                    End Using
+                Finally
+                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS h26_edoc CASCADE")
+                    ConexaoBd.CnBanco.Close()
+                End Try
+            End Sub)
+        Assert.Equal({Mensagem}, Mensagens.ToArray())
+    End Sub
+
+    ''' <summary>
+    ''' With the integration running by itself, the period is required whatever the connection field holds, and a
+    ''' period that is no number is marked on the field.
+    ''' </summary>
+    <Fact>
+    Public Sub Periodo_da_integracao_automatica_e_obrigatorio_e_texto_que_nao_e_numero_e_marcado()
+        Dim Erros As New List(Of String)
+        Tela_Teste.Executar(
+            Sub()
+                Dim Icones = Tela_Teste.Principal_Sem_Login()
+                Try
+                    Using Tela As New FrmEmpresaIntegracaoConfiguracao
+                        Tela.CreateControl()
+                        Dim Periodo = Achar(Of TextBox)(Tela, "txtGeraisPeriodoCicloIntegracao")
+                        Achar(Of TextBox)(Tela, "txtGeraisConexaoIntegracao").Text = "1"
+                        Achar(Of ComboBox)(Tela, "cmbGeraisIntegracaoAutomatizada").SelectedIndex = 1
+                        Erros.Add(Icones.GetError(Periodo))
+                        Periodo.Text = ","
+                        Levantar(Periodo, "OnValidating", New CancelEventArgs)
+                        Erros.Add(Icones.GetError(Periodo))
+                    End Using
+                Finally
+                    Tela_Teste.Definir_Principal(Nothing)
+                End Try
+            End Sub)
+        Assert.Equal({"Campo obrigatório", "Valor inválido"}, Erros.ToArray())
     End Sub
 
 End Class
