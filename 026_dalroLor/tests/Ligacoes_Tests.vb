@@ -6,8 +6,8 @@ Imports dalroLor
 ''' <summary>
 ''' Screens joined to the searches and checks they hand over to: the main window stands without its
 ''' login (Tela_Teste.Principal_Sem_Login), the program's connection reaches a schema of this test. The
-''' program writes SQL Server's dialect: the test connection drops the NOLOCK hint and dbo, and reads
-''' TOP 0 as LIMIT 0.
+''' program writes SQL Server's dialect: the test connection drops the NOLOCK hint and dbo, reads
+''' TOP 0 as LIMIT 0 and CONVERT(VARCHAR, value, style) as a cast to text.
 ''' </summary>
 Public Class Ligacoes_Tests
 
@@ -15,6 +15,7 @@ Public Class Ligacoes_Tests
 
     Private Shared Function Traducao(Sql As String) As String
         Sql = Regex.Replace(Replace(Sql, " WITH (NOLOCK)", ""), "\bDBO\.", "", RegexOptions.IgnoreCase)
+        Sql = Regex.Replace(Sql, "CONVERT\(VARCHAR, ([^,()]+), \d+\)", "CAST($1 AS VARCHAR)", RegexOptions.IgnoreCase)
         Return Regex.Replace(Sql, "^SELECT TOP 0 (.*)$", "SELECT $1 LIMIT 0", RegexOptions.IgnoreCase)
     End Function
 
@@ -175,6 +176,32 @@ Public Class Ligacoes_Tests
             End Sub)
         ' Five days after its due date (TBL_EMPRESAS) the client's open receivable makes it a debtor.
         Assert.Equal({"1:SIM", "2:"}, Pedidos.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Historico_de_materiais_pesquisa_o_consumo_ate_a_data_final_sem_data_inicial()
+        Dim Entradas As New List(Of Integer)
+        Dim Mensagens = No_Esquema(
+            "CREATE TABLE SEL_PESQUISA_HISTORICO_MATERIAIS_OP_CONSUMO (CD_ENTRADA INT, CD_FILIAL INT, CD_EMPRESA INT, CD_CLIENTE INT, CD_MATERIAL INT, " &
+            "DT_ENTRADA DATE, DS_CLIENTE VARCHAR(40), NR_QUANTIDADE_APONTADA NUMERIC(12,2), VL_CUSTO_TOTAL_QUANTIDADE_APONTADA NUMERIC(12,2)); " &
+            "INSERT INTO SEL_PESQUISA_HISTORICO_MATERIAIS_OP_CONSUMO VALUES (1, 1, 1, 3, 7, '2024-01-10', 'CLIENTE', 2, 20), (2, 1, 1, 3, 7, '2024-02-10', 'CLIENTE', 1, 10)",
+            Sub()
+                Using Tela As New frm_Historico_Materiais
+                    Tela.CreateControl()
+                    Tela_Teste.Achar(Of TextBox)(Tela, "txt_Produto").Text = "7"
+                    Tela_Teste.Achar(Of TextBox)(Tela, "txt_DtFinal").Text = New Date(2024, 1, 31).ToShortDateString()
+                    Dim Abas = Tela_Teste.Achar(Of TabControl)(Tela, "tab_Historico")
+                    Abas.SelectedTab = Abas.TabPages("tab_Ordem_Producao_Consumo")
+                    Tela_Teste.Levantar(Tela, "OnKeyDown", New KeyEventArgs(CType(Variaveis.Cd_Pesquisar, Keys)))
+                    ' The search binds its rows to the screen's navigator; a failed one binds none.
+                    For Each Linha As DataRowView In If(Tela_Teste.Achar(Of BindingNavigator)(Tela, "nav_Bar").BindingSource, New BindingSource)
+                        Entradas.Add(CInt(Linha("CD_ENTRADA")))
+                    Next
+                End Using
+            End Sub)
+        Assert.Empty(Mensagens)
+        ' With the start date left empty the range has no lower bound: the entry up to the final date.
+        Assert.Equal({1}, Entradas.ToArray())
     End Sub
 
     ''' <summary>
