@@ -420,24 +420,12 @@ Module Procedures
                     Case 1
                         Dim dt As Date = .Fields("DataHora").Value
                         Busca_DataHora_Servidor = dt.AddTicks(-(dt.Ticks Mod TimeSpan.TicksPerSecond))
-                        .Close()
-                        Exit Function
-                    Case 2
+                    Case 2, 3
                         Busca_DataHora_Servidor = CDate(.Fields("DataHora").Value).Date
-                        .Close()
-                        Exit Function
-                    Case 3
-                        Busca_DataHora_Servidor = CDate(.Fields("DataHora").Value).Date
-                        .Close()
-                        Exit Function
                     Case 4
                         Busca_DataHora_Servidor = Format(.Fields("DataHora").Value, "HH:mm")
-                        .Close()
-                        Exit Function
                     Case 5
                         Busca_DataHora_Servidor = .Fields("DataHora").Value
-                        .Close()
-                        Exit Function
                 End Select
                 .Close()
             End With
