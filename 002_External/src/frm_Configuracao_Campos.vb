@@ -134,7 +134,6 @@ Public Class frm_Configuracao_Campos
             dgv_Pesquisa.EndEdit()
             Bs_Faturamento.EndEdit()
             If dgv_Pesquisa.IsCurrentCellDirty Or Ds_Faturamento.HasChanges Then
-                dgv_Pesquisa.EndEdit()
                 cmdBuilder = New OleDb.OleDbCommandBuilder(Dt_Adapter_Faturamento)
                 Ds_Faturamento.Tables(0).GetChanges()
                 Dim linha As Integer = 0
