@@ -5,6 +5,14 @@ Partial Public Class frm_Historico_Materiais
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
+    ''' The start date of the date filters as yyyy-MM-dd. An empty start date filters from the
+    ''' earliest date, so a final date alone still limits the search.
+    ''' </summary>
+    Private Function Data_Inicial_Filtro() As String
+        Return Format(If(IsDate(txt_DtInicial.Text), CDate(txt_DtInicial.Text), Date.MinValue), "yyyy-MM-dd")
+    End Function
+
+    ''' <summary>
     ''' Loads production consumption rows for the current filters into their grid and binds the
     ''' shared navigation bar to them. Errors go to Trata_Erros instead of propagating to the
     ''' caller.
@@ -50,7 +58,7 @@ Partial Public Class frm_Historico_Materiais
                 ' BETWEEN compares them as strings that sort like dates, and any time of day is
                 ' dropped. A row stamped late on the final day still falls inside the range. The
                 ' range is applied only when the final date box holds a date.
-                _Where &= " AND (CONVERT(VARCHAR, DT_ENTRADA, 23) BETWEEN CONVERT(VARCHAR, '" & Format(If(IsDate(txt_DtInicial.Text), CDate(txt_DtInicial.Text), Date.MinValue), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
+                _Where &= " AND (CONVERT(VARCHAR, DT_ENTRADA, 23) BETWEEN CONVERT(VARCHAR, '" & Data_Inicial_Filtro() & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
             'Filtra por Numero de Serie
@@ -137,7 +145,7 @@ Partial Public Class frm_Historico_Materiais
             'Filtra Data Final
             If IsDate(txt_DtFinal.Text) Then
                 ' Orders are filtered on their emission date, while consumption uses DT_ENTRADA.
-                _Where &= " AND (CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Format(If(IsDate(txt_DtInicial.Text), CDate(txt_DtInicial.Text), Date.MinValue), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
+                _Where &= " AND (CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Data_Inicial_Filtro() & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
             'Filtra por Numero de Serie
@@ -230,7 +238,7 @@ Partial Public Class frm_Historico_Materiais
 
             'Filtra Data Final
             If IsDate(txt_DtFinal.Text) Then
-                _Where &= " AND (CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Format(If(IsDate(txt_DtInicial.Text), CDate(txt_DtInicial.Text), Date.MinValue), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
+                _Where &= " AND (CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Data_Inicial_Filtro() & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
             'Filtra Status
@@ -327,7 +335,7 @@ Partial Public Class frm_Historico_Materiais
 
             'Filtra Data Final
             If IsDate(txt_DtFinal.Text) Then
-                _Where &= " AND (CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Format(If(IsDate(txt_DtInicial.Text), CDate(txt_DtInicial.Text), Date.MinValue), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
+                _Where &= " AND (CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Data_Inicial_Filtro() & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
             'compartilhamento entre filiais
@@ -411,7 +419,7 @@ Partial Public Class frm_Historico_Materiais
 
             'Filtra Data Final
             If IsDate(txt_DtFinal.Text) Then
-                _Where &= " AND (CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Format(If(IsDate(txt_DtInicial.Text), CDate(txt_DtInicial.Text), Date.MinValue), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
+                _Where &= " AND (CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Data_Inicial_Filtro() & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
 
@@ -493,7 +501,7 @@ Partial Public Class frm_Historico_Materiais
 
             'Filtra Data Final
             If IsDate(txt_DtFinal.Text) Then
-                _Where &= " AND (CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Format(If(IsDate(txt_DtInicial.Text), CDate(txt_DtInicial.Text), Date.MinValue), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
+                _Where &= " AND (CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Data_Inicial_Filtro() & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
             'Filtra por Numero de Serie
@@ -572,7 +580,7 @@ Partial Public Class frm_Historico_Materiais
 
             'Filtra Data Final
             If IsDate(txt_DtFinal.Text) Then
-                _Where &= " AND (CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Format(If(IsDate(txt_DtInicial.Text), CDate(txt_DtInicial.Text), Date.MinValue), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
+                _Where &= " AND (CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Data_Inicial_Filtro() & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
             'Define Auto Incrementar

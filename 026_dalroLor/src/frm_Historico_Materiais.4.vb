@@ -43,7 +43,7 @@ Partial Public Class frm_Historico_Materiais
                 ' bounds use the same text form. BETWEEN is inclusive, so records on the first and
                 ' last day are kept whatever their time. This filter is added only when the final
                 ' date is valid. An initial date that is not a date gives no lower bound.
-                ls_Complemento = ls_Complemento & " AND " & "(CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Format(If(IsDate(txt_DtInicial.Text), CDate(txt_DtInicial.Text), Date.MinValue), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
+                ls_Complemento = ls_Complemento & " AND " & "(CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Data_Inicial_Filtro() & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
             '-------------------------
@@ -113,7 +113,7 @@ Partial Public Class frm_Historico_Materiais
             End If
 
             If IsDate(txt_DtFinal.Text) Then
-                ls_Complemento = ls_Complemento & " AND " & "(CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Format(If(IsDate(txt_DtInicial.Text), CDate(txt_DtInicial.Text), Date.MinValue), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
+                ls_Complemento = ls_Complemento & " AND " & "(CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Data_Inicial_Filtro() & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
             '-------------------------
@@ -185,7 +185,7 @@ Partial Public Class frm_Historico_Materiais
         End If
 
         If IsDate(txt_DtFinal.Text) Then
-            sb.Append(String.Format("AND (CONVERT(VARCHAR, ESTOQUE.DT_LANCAMENTO, 23) BETWEEN CONVERT(VARCHAR, '{0}', 102) AND CONVERT(VARCHAR, '{1}', 102)) ", Format(If(IsDate(txt_DtInicial.Text), CDate(txt_DtInicial.Text), Date.MinValue), "yyyy-MM-dd"), Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd")))
+            sb.Append(String.Format("AND (CONVERT(VARCHAR, ESTOQUE.DT_LANCAMENTO, 23) BETWEEN CONVERT(VARCHAR, '{0}', 102) AND CONVERT(VARCHAR, '{1}', 102)) ", Data_Inicial_Filtro(), Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd")))
         End If
 
         If IsNumeric(txt_Produto.Text) Then
@@ -243,7 +243,7 @@ Partial Public Class frm_Historico_Materiais
             End If
 
             If IsDate(txt_DtFinal.Text) Then
-                ls_Complemento = ls_Complemento & " AND " & "(CONVERT(VARCHAR, DT_ATUALIZACAO, 112) BETWEEN CONVERT(VARCHAR, '" & Format(If(IsDate(txt_DtInicial.Text), CDate(txt_DtInicial.Text), Date.MinValue), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
+                ls_Complemento = ls_Complemento & " AND " & "(CONVERT(VARCHAR, DT_ATUALIZACAO, 112) BETWEEN CONVERT(VARCHAR, '" & Data_Inicial_Filtro() & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
             '-------------------------
@@ -314,7 +314,7 @@ Partial Public Class frm_Historico_Materiais
             End If
 
             If IsDate(txt_DtFinal.Text) Then
-                ls_Complemento = ls_Complemento & " AND " & "(CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Format(If(IsDate(txt_DtInicial.Text), CDate(txt_DtInicial.Text), Date.MinValue), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
+                ls_Complemento = ls_Complemento & " AND " & "(CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Data_Inicial_Filtro() & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
             ' A status of zero means no status filter.
@@ -383,7 +383,7 @@ Partial Public Class frm_Historico_Materiais
             End If
 
             If IsDate(txt_DtFinal.Text) Then
-                ls_Complemento = ls_Complemento & " AND " & "(CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Format(If(IsDate(txt_DtInicial.Text), CDate(txt_DtInicial.Text), Date.MinValue), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
+                ls_Complemento = ls_Complemento & " AND " & "(CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Data_Inicial_Filtro() & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
             'Apenas itens que nao foram excluídos
@@ -445,7 +445,7 @@ Partial Public Class frm_Historico_Materiais
             End If
 
             If IsDate(txt_DtFinal.Text) Then
-                ls_Complemento = ls_Complemento & " AND " & "(CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Format(If(IsDate(txt_DtInicial.Text), CDate(txt_DtInicial.Text), Date.MinValue), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
+                ls_Complemento = ls_Complemento & " AND " & "(CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Data_Inicial_Filtro() & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
             Dim lo_Cmd As New ADODB.RecordsetClass
@@ -502,7 +502,7 @@ Partial Public Class frm_Historico_Materiais
 
 
             If IsDate(txt_DtFinal.Text) Then
-                ls_Complemento = ls_Complemento & " AND " & "(CONVERT(VARCHAR, DT_ENTRADA, 23) BETWEEN CONVERT(VARCHAR, '" & Format(If(IsDate(txt_DtInicial.Text), CDate(txt_DtInicial.Text), Date.MinValue), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
+                ls_Complemento = ls_Complemento & " AND " & "(CONVERT(VARCHAR, DT_ENTRADA, 23) BETWEEN CONVERT(VARCHAR, '" & Data_Inicial_Filtro() & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
             '-------------------------

@@ -48,7 +48,7 @@ Partial Public Class frm_Historico_Materiais
                 ' Both dates become yyyy-MM-dd, the same text form style 23 gives DT_EMISSAO. That
                 ' way BETWEEN compares strings in date order and includes both end days. Example:
                 ' '2024-01-01' to '2024-01-31' covers all of January.
-                ls_Sql += " AND (CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Format(If(IsDate(txt_DtInicial.Text), CDate(txt_DtInicial.Text), Date.MinValue), "yyyy-MM-dd") & "', 102) AND " & "CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
+                ls_Sql += " AND (CONVERT(VARCHAR, DT_EMISSAO, 23) BETWEEN CONVERT(VARCHAR, '" & Data_Inicial_Filtro() & "', 102) AND " & "CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
 
             End If
 
