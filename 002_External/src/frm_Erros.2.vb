@@ -60,6 +60,24 @@ Partial Public Class frm_Erros
 
 #Region "Procura Tipo de Dados no Banco de Dados Local e caso Exista Diferença"
     ''' <summary>
+    ''' A column's type as its definition writes it, from a row of INFORMATION_SCHEMA.COLUMNS: the
+    ''' character and binary types with their length ("max" where it is -1), decimal and numeric with
+    ''' precision and scale joined by a comma and a space ("decimal(18, 2)"), any other type by name
+    ''' alone. The clean database's column and the local one are both written here, so an unchanged
+    ''' column compares equal.
+    ''' </summary>
+    Private Shared Function Tipo_Coluna(ByVal Rs As ADODB.Recordset) As String
+        Select Case Rs.Fields("DATA_TYPE").Value
+            Case "varchar", "char", "nvarchar", "nchar", "varbinary", "binary"
+                Return Rs.Fields("DATA_TYPE").Value & "(" & IIf(Rs.Fields("CHARACTER_MAXIMUM_LENGTH").Value = -1, "max", Rs.Fields("CHARACTER_MAXIMUM_LENGTH").Value) & ")"
+            Case "decimal", "numeric"
+                Return Rs.Fields("DATA_TYPE").Value & "(" & Rs.Fields("NUMERIC_PRECISION").Value & ", " & Rs.Fields("NUMERIC_SCALE").Value & ")"
+            Case Else
+                Return CStr(Rs.Fields("DATA_TYPE").Value)
+        End Select
+    End Function
+
+    ''' <summary>
     ''' Returns True only when the local column's type, nullability and default text all equal the
     ''' expected values. Returns False when any differs, after trying to drop the column's default
     ''' constraint, and also on any error, since an unassigned Boolean function returns False.
@@ -125,17 +143,7 @@ Partial Public Class frm_Erros
                 ' With no matching row, Data_Type, _Campo_Nulo and _Dados_padrao stay "", so any
                 ' non-empty expected value takes the mismatch path.
                 If .RecordCount > 0 Then
-                    Select Case .Fields("DATA_TYPE").Value
-                        Case "varchar", "char", "nvarchar", "nchar", "varbinary", "binary"
-                            Data_Type = .Fields("DATA_TYPE").Value & "(" & IIf(.Fields("CHARACTER_MAXIMUM_LENGTH").Value = -1, "max", .Fields("CHARACTER_MAXIMUM_LENGTH").Value) & ")"
-                        Case "decimal", "numeric"
-                            ' Precision and scale are joined by a comma and a space, so
-                            ' decimal(18,2) becomes "decimal(18, 2)". The expected string must use
-                            ' that form.
-                            Data_Type = .Fields("DATA_TYPE").Value & "(" & .Fields("NUMERIC_PRECISION").Value & ", " & .Fields("NUMERIC_SCALE").Value & ")"
-                        Case Else
-                            Data_Type = CStr(.Fields("DATA_TYPE").Value)
-                    End Select
+                    Data_Type = Tipo_Coluna(RsTabela)
                     If _Campo_Identity <> "" Then
                         ' The leading and trailing spaces are part of the compared text, so the
                         ' expected definition must carry " IDENTITY(1,1) " spelled exactly this

@@ -13,7 +13,6 @@ Partial Public Class frm_Erros
             Dim Sql_Nome_Table As String
             Dim Sql_Data_Type As String
             Dim Sql_NomeCampoAutoInc As String
-            Dim Sql_Data_Type_Original As Object
             Dim Sql_View As String
             Dim Rst As ADODB.Recordset
             Dim Sql_Recordset As String
@@ -101,19 +100,7 @@ Partial Public Class frm_Erros
                         ' Cleared for each column so that a default constraint name from the
                         ' previous column is never added again.
                         Sql_NomeDefault = ""
-                        Sql_Data_Type_Original = Rst.Fields("DATA_TYPE").Value
-                        ' Only the character and binary types get a length ("max" where it is -1),
-                        ' and only decimal and numeric get precision and scale. Any other type is
-                        ' written by name alone. For example, decimal with precision 18 and scale 2
-                        ' gives "decimal(18, 2)". Get_DataType_Coluna_Tabela_Local builds the local
-                        ' type the same way, so that an unchanged column compares equal.
-                        If Sql_Data_Type_Original = "varchar" OrElse Sql_Data_Type_Original = "char" OrElse Sql_Data_Type_Original = "nvarchar" OrElse Sql_Data_Type_Original = "nchar" OrElse Sql_Data_Type_Original = "varbinary" OrElse Sql_Data_Type_Original = "binary" Then
-                            Sql_Data_Type = Rst.Fields("DATA_TYPE").Value & "(" & IIf(Rst.Fields("CHARACTER_MAXIMUM_LENGTH").Value = -1, "max", Rst.Fields("CHARACTER_MAXIMUM_LENGTH").Value) & ")"
-                        ElseIf Sql_Data_Type_Original = "decimal" OrElse Sql_Data_Type_Original = "numeric" Then
-                            Sql_Data_Type = Rst.Fields("DATA_TYPE").Value & "(" & Rst.Fields("NUMERIC_PRECISION").Value & ", " & Rst.Fields("NUMERIC_SCALE").Value & ")"
-                        Else
-                            Sql_Data_Type = Rst.Fields("DATA_TYPE").Value
-                        End If
+                        Sql_Data_Type = Tipo_Coluna(Rst)
 
                         If Sql_NomeCampoAutoInc <> "" Then
                             If Sql_NomeCampoAutoInc = Rst.Fields("COLUMN_NAME").Value Then
