@@ -3,13 +3,34 @@ Imports ADODB
 Partial Public Module Procedures
 
     ''' <summary>
+    ''' Applies the user's saved search columns (all rows of R1) to one grid. CD_INDICE_COLUNA is the
+    ''' grid's column index at the time the row was written. A row whose index and name do not match
+    ''' a column of this grid belongs to another grid and is skipped.
+    ''' </summary>
+    Private Sub Aplica_Colunas_Salvas(ByVal Grade As DataGridView, ByVal R1 As ADODB.Recordset)
+        R1.MoveFirst()
+        While R1.EOF = False
+            Dim Coluna_Atual As Integer = R1.Fields("CD_INDICE_COLUNA").Value
+
+            If Coluna_Atual < Grade.ColumnCount AndAlso Grade.Columns(Coluna_Atual).Name = CStr(R1.Fields("DS_COLUNA").Value) Then
+                If R1.Fields("X_VISIVEL").Value = True Then
+                    Grade.Columns(Coluna_Atual).Visible = True
+                Else
+                    Grade.Columns(Coluna_Atual).Visible = False
+                End If
+            End If
+            R1.MoveNext()
+        End While
+    End Sub
+
+    ''' <summary>
     ''' Keeps one row per visible grid column for this form's name and the current user in
     ''' TBL_CONFIGURACOES_PESQUISAS, then applies the stored X_VISIVEL flags to the grid columns. C1
     ''' and C2 are declared Object, so ColumnCount and Columns are resolved at run time.
     ''' </summary>
     Private Sub Configura_Colunas_Pesquisa(ByVal Formulario As Form)
         Dim Total_Colunas As Long = 0
-        Dim Contador_Geral, Coluna_Atual As Integer
+        Dim Contador_Geral As Integer
         Dim C1 As Object
         Dim R1 As Recordset
         Dim SQLG As String
@@ -87,22 +108,7 @@ Partial Public Module Procedures
                 If R1.RecordCount > 0 Then
                     For Each C1 In Formulario_Pesquisa.Controls
                         If TypeName(C1) = "DataGridView" Then
-                            R1.MoveFirst()
-                            While R1.EOF = False
-                                ' CD_INDICE_COLUNA is the grid's column index at the time the row
-                                ' was written. A row whose index and name do not match a column
-                                ' of this grid belongs to another grid and is skipped.
-                                Coluna_Atual = R1.Fields("CD_INDICE_COLUNA").Value
-
-                                If Coluna_Atual < C1.ColumnCount AndAlso C1.Columns(Coluna_Atual).Name = CStr(R1.Fields("DS_COLUNA").Value) Then
-                                    If R1.Fields("X_VISIVEL").Value = True Then
-                                        C1.Columns(Coluna_Atual).Visible = True
-                                    Else
-                                        C1.Columns(Coluna_Atual).Visible = False
-                                    End If
-                                End If
-                                R1.MoveNext()
-                            End While
+                            Aplica_Colunas_Salvas(C1, R1)
                         End If
                     Next C1
                 End If
@@ -196,38 +202,14 @@ Partial Public Module Procedures
                     If R1.RecordCount > 0 Then
                         For Each C2 In Formulario_Pesquisa.Controls
                             If TypeName(C2) = "DataGridView" Then
-                                R1.MoveFirst()
-                                While R1.EOF = False
-                                    Coluna_Atual = R1.Fields("CD_INDICE_COLUNA").Value
-
-                                    If Coluna_Atual < C2.ColumnCount AndAlso C2.Columns(Coluna_Atual).Name = CStr(R1.Fields("DS_COLUNA").Value) Then
-                                        If R1.Fields("X_VISIVEL").Value = True Then
-                                            C2.Columns(Coluna_Atual).Visible = True
-                                        Else
-                                            C2.Columns(Coluna_Atual).Visible = False
-                                        End If
-                                    End If
-                                    R1.MoveNext()
-                                End While
+                                Aplica_Colunas_Salvas(C2, R1)
                             End If
                         Next C2
                     End If
                 Else
                     For Each C2 In Formulario_Pesquisa.Controls
                         If TypeName(C2) = "DataGridView" Then
-                            R1.MoveFirst()
-                            While R1.EOF = False
-                                Coluna_Atual = R1.Fields("CD_INDICE_COLUNA").Value
-
-                                If Coluna_Atual < C2.ColumnCount AndAlso C2.Columns(Coluna_Atual).Name = CStr(R1.Fields("DS_COLUNA").Value) Then
-                                    If R1.Fields("X_VISIVEL").Value = True Then
-                                        C2.Columns(Coluna_Atual).Visible = True
-                                    Else
-                                        C2.Columns(Coluna_Atual).Visible = False
-                                    End If
-                                End If
-                                R1.MoveNext()
-                            End While
+                            Aplica_Colunas_Salvas(C2, R1)
                         End If
                     Next C2
                 End If
