@@ -302,8 +302,10 @@ Partial Public Class frm_Importar_CTe
             End If
 
             If Not String.IsNullOrEmpty(Ds_Caminho_CTe.Trim) Then
-                If Not Directory.Exists(Path.GetPathRoot(Ds_Caminho_CTe)) Then Directory.CreateDirectory(Ds_Caminho_CTe)
-                ofd.InitialDirectory = Path.GetPathRoot(Ds_Caminho_CTe)
+                Dim Ds_Pasta_CTe As String = Ds_Caminho_CTe
+                If File.Exists(Ds_Caminho_CTe) OrElse Path.GetExtension(Ds_Caminho_CTe).Equals(".xml", StringComparison.OrdinalIgnoreCase) Then Ds_Pasta_CTe = Path.GetDirectoryName(Ds_Caminho_CTe)
+                If Not Directory.Exists(Ds_Pasta_CTe) Then Directory.CreateDirectory(Ds_Pasta_CTe)
+                ofd.InitialDirectory = Ds_Pasta_CTe
             Else
                 ofd.InitialDirectory = My.Application.Info.DirectoryPath
             End If
@@ -355,7 +357,7 @@ Partial Public Class frm_Importar_CTe
                     .CursorLocation = CursorLocationEnum.adUseClient
                     Sql = "SELECT CD_MATERIAL, IM_FOTO, DS_MATERIAL, X_LEMBRETE_VENDA_OBS, DS_OBS, DS_ABREVIATURA, VL_VENDA" & _
                           " FROM DBO.SEL_MATERIAIS" & _
-                          " WHERE (X_SERVICO = 0) AND (CD_MATERIAL = " & txt_Produto.Text & " OR CD_CODBARRA = '" & txt_Produto.Text & "' OR CD_IDENTIFICACAO = '" & txt_Produto.Text & "') AND (X_ATIVO = 1) AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%' OR CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+                          " WHERE (X_SERVICO = 0) AND (CD_MATERIAL = " & txt_Produto.Text & " OR CD_CODBARRA = '" & txt_Produto.Text & "' OR CD_IDENTIFICACAO = '" & txt_Produto.Text & "') AND (X_ATIVO = 1) AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR ';' + REPLACE(CD_FILIAL_MATERIAL,' ','') + ';' LIKE '%;" & Codigo_Filial & ";%')"
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rc_Produto, Sql)
                     Sql = String.Empty
                     If .RecordCount = 0 Then
