@@ -51,6 +51,7 @@ Partial Public Class frm_Importar_CTe
                         lbl_Centro_Custo.Text = rsContaGerencial.Fields("DS_CENTRO_CUSTO").Value
                     End If
                 End If
+                rsContaGerencial.Close()
 
                 ' An empty description after the lookup is treated as no account found.
                 If String.IsNullOrEmpty(lbl_Conta_Gerencial.Text) Then
@@ -200,6 +201,7 @@ Partial Public Class frm_Importar_CTe
             Call Loading_Fim(False)
 
             Dim registroImportado As Integer = rsQuantidade.Fields("QUANTIDADE").Value
+            rsQuantidade.Close()
             MsgBox($"Quantidade de notas carregadas: {registroImportado}.", MsgBoxStyle.Information, My.Application.Info.Title)
 
         Catch ex As Exception
