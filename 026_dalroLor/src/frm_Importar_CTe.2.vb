@@ -471,7 +471,7 @@ Partial Public Class frm_Importar_CTe
             With Ds_Configuracoes_Padrao_Sistema
                 If .Tables.Count > 0 Then
                     If .Tables(0).Rows.Count > 0 Then
-                        Ds_Caminho_CTe = .Tables(0).Rows(0)("DS_CAMINHO_IMPORTAR_NFE").ToString
+                        Ds_Caminho_CTe = Caminho
                         validarFiliaisCarteiraPagamento = CBool(.Tables(0).Rows(0)("X_VALIDAR_CLIENTES_FILIAL"))
                     End If
                 End If
