@@ -157,7 +157,7 @@ Partial Public Class frm_Importar_CTe
                     ' The CDbl result is turned to text in the current culture and its comma
                     ' replaced by a dot, so under a comma-decimal culture 150,75 is stored as
                     ' "150.75".
-                    rsTemItens.Fields("VL_TOTAL").Value = Replace(CDbl(Replace(d.nDocFisc, ".", " ")), ",", ".")
+                    rsTemItens.Fields("VL_TOTAL").Value = Replace(CDbl(Replace(d.nDocFisc, ".", ",")), ",", ".")
 
                     rsTemItens.Fields("TIPO_DOCUMENTO").Value = d.nTpDoc
                     rsTemItens.Fields("NR_CHAVE_NFE").Value = d.nChaveNFE
@@ -355,6 +355,9 @@ Partial Public Class frm_Importar_CTe
             If Not IsNumeric(txt_FrPagto.Text) Then Call Provider_Erro(frm_Principal.ErrorProvider, txt_FrPagto, "Código da Forma de Pagamento é Obrigatório.")
             If Not IsNumeric(txt_CME.Text) Then Call Provider_Erro(frm_Principal.ErrorProvider, txt_CME, "Código da Natureza de Estoque é Obrigatório.")
             If (txt_Almoxarifado.Enabled) AndAlso Not IsNumeric(txt_Almoxarifado.Text) Then Call Provider_Erro(frm_Principal.ErrorProvider, txt_Almoxarifado, "Código do Almoxarifado é Obrigatório.")
+            ' With no system configuration loaded, neither field is required.
+            If _configuracoesPadraoSistema?.ContaGerencialObrigatoria = True AndAlso String.IsNullOrWhiteSpace(txt_Conta_Gerencial.Text) Then Call Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Gerencial, "Código da Conta Gerencial é Obrigatória.")
+            If _configuracoesPadraoSistema?.DesdobramentoCustoObrigatorio = True AndAlso String.IsNullOrWhiteSpace(txt_Centro_Custo.Text) Then Call Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo, "Código do Centro de Custo é Obrigatório.")
             If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) Then
                 MsgBox("Existem Campos que ainda não Foram Validados. Favor Corrigir!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                 Call Seta_Foco_Erro(frm_Principal.ErrorProvider, Me)
@@ -373,10 +376,6 @@ Partial Public Class frm_Importar_CTe
                     Return False
                 End If
             End If
-
-            ' With no system configuration loaded, neither field is required.
-            If _configuracoesPadraoSistema?.ContaGerencialObrigatoria = True AndAlso String.IsNullOrWhiteSpace(txt_Conta_Gerencial.Text) Then Call Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Gerencial, "Código da Conta Gerencial é Obrigatória.")
-            If _configuracoesPadraoSistema?.DesdobramentoCustoObrigatorio = True AndAlso String.IsNullOrWhiteSpace(txt_Centro_Custo.Text) Then Call Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo, "Código do Centro de Custo é Obrigatório.")
 
             ' The import runs only when the user answers Yes.
             Return MsgBox("Confirma importar CT-e(s) selecionado(s)?", MsgBoxStyle.Question + vbYesNo, My.Application.Info.Title) = vbYes
