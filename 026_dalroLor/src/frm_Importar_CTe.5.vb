@@ -199,7 +199,7 @@ Partial Public Class frm_Importar_CTe
                             End If
                             rs.Fields("DS_EXTENSAO_ARQUIVO").Value = ".xml"
 
-                            Dim bytesArq As Byte() = System.Text.Encoding.UTF8.GetBytes(Nota(Indice_Nota).xmlCTe.ToString())
+                            Dim bytesArq As Byte() = System.Text.Encoding.UTF8.GetBytes(Nota.First(Function(p) p.nChave = Convert.ToString(Dt_Importacao.Fields("NR_CHAVE_CTE").Value)).xmlCTe.ToString())
 
                             Dim StreamArq As New System.IO.MemoryStream(bytesArq)
                             Dim array(CInt(StreamArq.Length - 1)) As Byte
@@ -223,6 +223,8 @@ Partial Public Class frm_Importar_CTe
                             Ds_Cme_Entrada = txt_CME.Text
                             Ds_Desc_Cme_Entrada = lbl_CME.Text
 
+                            Ds_Produto = Codigo_Numerico(txt_Produto.Text)
+
                             ' VERIFICA SE TEM GRADE TRIBUTARIA ESPECIFICA
                             Dim Dt_Tributaria As DataSet = Funcoes.Get_Grade_Tributaria(Me, "", cd_fornecedor, Ds_Produto, Ds_UF_Entidade, True, 0, 0)
                             If Dt_Tributaria.Tables.Count > 0 Then
@@ -234,21 +236,13 @@ Partial Public Class frm_Importar_CTe
                                 End If
                             End If
 
-                            Ds_Produto = Codigo_Numerico(txt_Produto.Text)
-
                             Descricao_Material = Funcoes.Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, "DS_MATERIAL", "TBL_MATERIAIS", String.Format("CD_MATERIAL = {0}", Ds_Produto), "", "")
 
                             Dim Icms As String = 0
                             Dim Base_Calc_Icms As String = 0
                             Dim Al_Icms As String = "0"
 
-                            Dim BaseIcms = Nota.Where(
-                                Function(p)
-                                    Return p.nItem = 1
-                                End Function).Select(
-                                Function(p)
-                                    Return p
-                                End Function).FirstOrDefault
+                            Dim BaseIcms = Nota.First(Function(p) p.nChave = Convert.ToString(Dt_Importacao.Fields("NR_CHAVE_CTE").Value))
 
                             If BaseIcms.vBC > 0 Then
                                 Vl_Total_Produto = BaseIcms.vTotal
@@ -396,7 +390,7 @@ Partial Public Class frm_Importar_CTe
                             Bs_Pesquisa.MoveNext()
 
                             'Rateio ICMS
-                            String_Sql.Append(String.Format("SP_CALCULA_IMPOSTOS_COMPRAS_NOTA_ENTRADA ({0}, {1}, {2}, {3})", Numero_Entrada, 1, Ds_Cme_Entrada, Ds_Produto))
+                            String_Sql.Append(String.Format("SP_CALCULA_IMPOSTOS_COMPRAS_NOTA_ENTRADA {0}, {1}, {2}, {3}", Numero_Entrada, 1, Ds_Cme_Entrada, Ds_Produto))
 
                             CnBanco.Execute(String_Sql.ToString)
                             String_Sql.Clear()
