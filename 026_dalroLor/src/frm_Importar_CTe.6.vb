@@ -174,6 +174,7 @@ Partial Public Class frm_Importar_CTe
 
         Finally
 
+            If rcsItensNotaEntrada.State = ObjectStateEnum.adStateOpen Then rcsItensNotaEntrada.Close()
             rcsItensNotaEntrada = Nothing
 
         End Try
@@ -245,9 +246,9 @@ Partial Public Class frm_Importar_CTe
             Dim valorParcela As Double = vl_total / rcs_Forma_Pagto_Dias.RecordCount
 
             ' Truncates the installment to two decimals by cutting the text two characters past
-            ' the decimal comma, so it depends on a comma separator. Example: 100 / 3 = 33.333…
+            ' the decimal separator. Example: 100 / 3 = 33.333…
             ' becomes 33.33.
-            valorParcela = Microsoft.VisualBasic.Left(valorParcela, InStr(1, Microsoft.VisualBasic.Format(valorParcela, "Standard"), ",") + 2)
+            valorParcela = Microsoft.VisualBasic.Left(valorParcela, Len(Microsoft.VisualBasic.Format(Fix(valorParcela), "0")) + 3)
 
             ' The remainder lost to truncation. Example: 100 − 33.33 × 3 = 0.01.
             Dim dif As Double = Format(vl_total - (valorParcela * rcs_Forma_Pagto_Dias.RecordCount), "0.00")
@@ -295,6 +296,8 @@ Partial Public Class frm_Importar_CTe
                 Loop
             End If
 
+            If rcs_Forma_Pagto_Dias.State = ObjectStateEnum.adStateOpen Then rcs_Forma_Pagto_Dias.Close()
+
         Catch ex As Exception
             Trata_Erros(ex.Message + _
                         vbNewLine + _
@@ -308,9 +311,9 @@ Partial Public Class frm_Importar_CTe
     ''' a blank key.
     ''' </summary>
     Private Sub Atualiza_ChaveNFe_Entrada(ByVal codigoEntrada As String)
+        Dim rcs_NotaEmitida As New Recordset
+        Dim rcs_EntradaNota As New Recordset
         Try
-            Dim rcs_NotaEmitida As New Recordset
-            Dim rcs_EntradaNota As New Recordset
             Dim sql As String = String.Empty
 
             With rcs_EntradaNota
@@ -366,6 +369,9 @@ Partial Public Class frm_Importar_CTe
             Trata_Erros(ex.Message + _
                         vbNewLine + _
                         "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            If rcs_NotaEmitida.State = ObjectStateEnum.adStateOpen Then rcs_NotaEmitida.Close()
+            If rcs_EntradaNota.State = ObjectStateEnum.adStateOpen Then rcs_EntradaNota.Close()
         End Try
     End Sub
 
