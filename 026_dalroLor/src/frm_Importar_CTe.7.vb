@@ -165,7 +165,7 @@ Partial Public Class frm_Importar_CTe
 
                     ' ISNULL wraps the whole expression, so an entry with no retained rows yields
                     ' 0 rather than NULL.
-                    sSql_Para_Parcelas = ("SELECT ISNULL(SUM(VL_INSS) + SUM(VL_ISSQN) + SUM(VL_IRRF) + SUM(VL_PIS) + SUM(VL_COFINS) + SUM(VL_CSLL),0) AS VL_RETIDO " &
+                    sSql_Para_Parcelas = ("SELECT ISNULL(SUM(ISNULL(VL_INSS,0) + ISNULL(VL_ISSQN,0) + ISNULL(VL_IRRF,0) + ISNULL(VL_PIS,0) + ISNULL(VL_COFINS,0) + ISNULL(VL_CSLL,0)),0) AS VL_RETIDO " &
                                             "FROM DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA_RETIDO " &
                                             "WHERE (CD_ENTRADA = " & CLng(Cod_Entrada) & ")")
 
@@ -261,6 +261,9 @@ Partial Public Class frm_Importar_CTe
                     ElseIf IsDBNull(Rst_Parcelas.Fields("DS_CODIGO_BARRA").Value) = True And IsDBNull(Rst_Parcelas.Fields("DS_LINHA_DIGITAVEL").Value) = False Then
                         CnBanco.Execute("INSERT INTO DBO.TBL_FINANCEIRO_TITULOS_APAGAR_PARCELAS(    CD_LANCAMENTO,            NR_PARCELA,                         DT_ACEITE_BOLETO,         CD_USUARIO,             CD_USUARIOAT,                              DT_VENCIMENTO,                                                              VL_PARCELA,                                     DS_CODIGO_BARRA,  DS_LINHA_DIGITAVEL) " &
                                                     "VALUES                                                (" & Cd_Gerador_SQL & " , " & Rst_Parcelas.Fields("NR_PARCELA").Value & ", " & Dt_Aceite_Boleto_Wk & ", " & Codigo_Usuario & ", " & Codigo_Usuario & ", CONVERT(DATETIME, '" & Format(CDate(Rst_Parcelas.Fields("DT_VENCIMENTO").Value), "yyyy-MM-dd") & "', 102), " & Replace(Rst_Parcelas.Fields("VL_PARCELA").Value, ",", ".") & ", Null,             '" & Replace(Rst_Parcelas.Fields("DS_LINHA_DIGITAVEL").Value, "'", "''") & "')")
+                    Else
+                        CnBanco.Execute("INSERT INTO DBO.TBL_FINANCEIRO_TITULOS_APAGAR_PARCELAS(    CD_LANCAMENTO,            NR_PARCELA,                         DT_ACEITE_BOLETO,         CD_USUARIO,             CD_USUARIOAT,                              DT_VENCIMENTO,                                                              VL_PARCELA,                                        DS_CODIGO_BARRA,    DS_LINHA_DIGITAVEL) " &
+                                                    "VALUES                                                (" & Cd_Gerador_SQL & " , " & Rst_Parcelas.Fields("NR_PARCELA").Value & ", " & Dt_Aceite_Boleto_Wk & ", " & Codigo_Usuario & ", " & Codigo_Usuario & ", CONVERT(DATETIME, '" & Format(CDate(Rst_Parcelas.Fields("DT_VENCIMENTO").Value), "yyyy-MM-dd") & "', 102), " & Replace(Rst_Parcelas.Fields("VL_PARCELA").Value, ",", ".") & ", '" & Replace(Rst_Parcelas.Fields("DS_CODIGO_BARRA").Value, "'", "''") & "', '" & Replace(Rst_Parcelas.Fields("DS_LINHA_DIGITAVEL").Value, "'", "''") & "')")
                     End If
 
                     Rst_Parcelas.MoveNext()
