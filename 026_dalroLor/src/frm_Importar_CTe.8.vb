@@ -101,7 +101,7 @@ Partial Public Class frm_Importar_CTe
 
                                     If CDbl(Rst1.Fields("NR_DIA_VENCIMENTO").Value) > 0 Then
 
-                                        Dt_Vencimento = Format(CDbl(Rst1.Fields("NR_DIA_VENCIMENTO").Value), "00") & "/" & Format(CDbl(Month(CDate(Dt_Vencimento))), "00") & "/" & Year(CDate(Dt_Vencimento))
+                                        Dt_Vencimento = Format(Math.Min(CDbl(Rst1.Fields("NR_DIA_VENCIMENTO").Value), DateTime.DaysInMonth(Year(CDate(Dt_Vencimento)), Month(CDate(Dt_Vencimento)))), "00") & "/" & Format(CDbl(Month(CDate(Dt_Vencimento))), "00") & "/" & Year(CDate(Dt_Vencimento))
 
                                     End If
 
@@ -188,8 +188,12 @@ Partial Public Class frm_Importar_CTe
 
                     End While
 
+                    If Rst1.State = 1 Then Rst1.Close()
+                    Rst1 = Nothing
+
                 End If
 
+                If Rst.State = 1 Then Rst.Close()
                 Rst = Nothing
                 Cd_Lancamento = 0
 
@@ -244,7 +248,7 @@ Partial Public Class frm_Importar_CTe
 
             If Rst.RecordCount > 0 Then
 
-                If X_Gera_Lancamento_Unico = True Then
+                If True Then
 
                     Rst.Close()
                     Rst = Nothing
@@ -381,13 +385,13 @@ Partial Public Class frm_Importar_CTe
                             End With
 
                             Comando = "SELECT " &
-                                                "ISNULL(" &
-                                                    "SUM(VL_INSS) + " &
-                                                    "SUM(VL_ISSQN) + " &
-                                                    "SUM(VL_IRRF) + " &
-                                                    "SUM(VL_PIS) + " &
-                                                    "SUM(VL_COFINS) + " &
-                                                    "SUM(VL_CSLL),0) AS VL_RETIDO " &
+                                                "ISNULL(SUM(" &
+                                                    "ISNULL(VL_INSS,0) + " &
+                                                    "ISNULL(VL_ISSQN,0) + " &
+                                                    "ISNULL(VL_IRRF,0) + " &
+                                                    "ISNULL(VL_PIS,0) + " &
+                                                    "ISNULL(VL_COFINS,0) + " &
+                                                    "ISNULL(VL_CSLL,0)),0) AS VL_RETIDO " &
                                          "FROM DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA_RETIDO " &
                                          "WHERE (CD_ENTRADA = " & Cod_Entrada & ")"
 
@@ -510,10 +514,14 @@ Partial Public Class frm_Importar_CTe
 
                             Cd_Caixa = Funcoes.Busca_Identity("TBL_FINANCEIRO_CONTA_CORRENTE_LANCAMENTOS_DIARIOS")
 
-                            frm_Principal.st_Status.Text = "Aguarde... Gerando Contabilização do Lançamento [Caixa - Item]."
-                            System.Windows.Forms.Application.DoEvents()
+                            If Variaveis.X_Contabilizar Then
 
-                            CnBanco.Execute("SP_CONTABIL_CONTABILIZAR " & Cd_Caixa & ", 2, " & Cd_Filial & ", 1, 1")
+                                frm_Principal.st_Status.Text = "Aguarde... Gerando Contabilização do Lançamento [Caixa - Item]."
+                                System.Windows.Forms.Application.DoEvents()
+
+                                CnBanco.Execute("SP_CONTABIL_CONTABILIZAR " & Cd_Caixa & ", 2, " & Cd_Filial & ", 1, 1")
+
+                            End If
 
                             Rst.MoveNext()
 
@@ -528,6 +536,7 @@ Partial Public Class frm_Importar_CTe
 
             End If
 
+            If Rst IsNot Nothing AndAlso Rst.State = 1 Then Rst.Close()
             Rst = Nothing
 
             Cd_Conta_Pagamento_Avista = String.Empty

@@ -155,7 +155,7 @@ Partial Public Class frm_NotaFiscal_Entrada
 							If CDbl(X_Valor) > 0 Then
 
 								If CDbl(rsCadastroTitulos.Fields("NR_DIA_VENCIMENTO").Value) > 0 Then
-									X_DT_Vencimento = Format$(CDbl(rsCadastroTitulos.Fields("NR_DIA_VENCIMENTO").Value), "00") & "/" &
+									X_DT_Vencimento = Format$(Math.Min(CDbl(rsCadastroTitulos.Fields("NR_DIA_VENCIMENTO").Value), DateTime.DaysInMonth(Year(X_DT_Vencimento), Month(X_DT_Vencimento))), "00") & "/" &
 													  Format$(CDbl(Month(X_DT_Vencimento)), "00") & "/" &
 													  Year((X_DT_Vencimento))
 								End If
