@@ -22,12 +22,12 @@ Partial Public Class frm_Importar_CTe
     ''' and are not rethrown, so the caller continues.
     ''' </summary>
     Private Sub Atualiza_Valor_Reposicao(ByVal Cod_Entrada As String)
+        Dim rAux As New ADODB.Recordset
         Try
 
             frm_Principal.st_Status.Text = "Aguarde... Verificando se Atualiza Valor de Reposição."
             Application.DoEvents()
 
-            Dim rAux As New ADODB.Recordset
             Dim sSql As String
 
             Dim b_AuxItens As ADODB.Recordset
@@ -76,18 +76,19 @@ Partial Public Class frm_Importar_CTe
             frm_Principal.st_Status.Text = "Pronto."
 
         Catch ex As Exception
+            If rAux IsNot Nothing AndAlso rAux.State <> 0 Then rAux.Close()
             Trata_Erros(ex.Message & vbNewLine &
                     "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
 
     Private Sub Atualiza_Valores_Markup(ByVal Cod_Entrada As String, ByVal Fornecedor As String, ByVal Documento As String, ByVal Cd_Filial As String)
+        Dim rAux As New ADODB.Recordset
         Try
 
             frm_Principal.st_Status.Text = "Aguarde... Buscando Itens do Lançamento - Markup."
             Application.DoEvents()
 
-            Dim rAux As New ADODB.Recordset
             Dim sSql As String
 
             Dim b_AuxItens As ADODB.Recordset
@@ -156,6 +157,7 @@ Partial Public Class frm_Importar_CTe
             frm_Principal.st_Status.Text = "Pronto."
 
         Catch ex As Exception
+            If rAux IsNot Nothing AndAlso rAux.State <> 0 Then rAux.Close()
             Trata_Erros(ex.Message & vbNewLine &
                     "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
