@@ -127,6 +127,7 @@ Partial Public Class frm_Importar_CTe
                 Rst_Cliente.Fields("CD_USUARIOAT").Value = Codigo_Usuario
                 Rst_Cliente.Fields("X_CLIENTE").Value = 1
                 Rst_Cliente.Update()
+                Rst_Cliente.Close()
 
                 ' *** GERA CONTA CONTABIL *** '
 
@@ -279,6 +280,7 @@ Partial Public Class frm_Importar_CTe
                 Rst_Fornecedor.Fields("CD_USUARIOAT").Value = Codigo_Usuario
                 Rst_Fornecedor.Fields("X_FORNECEDOR").Value = 1
                 Rst_Fornecedor.Update()
+                Rst_Fornecedor.Close()
 
                 ' *** GERA CONTA CONTABIL *** '
 
@@ -378,7 +380,7 @@ Partial Public Class frm_Importar_CTe
 
                 Dim CNPJ_Diferente_Filial = Nr_CNPJ IsNot Nothing And Nr_CNPJ_Proprio <> UtilitarioTexto.RemoverFormatacaoCnpjCpf(Nr_CNPJ_Filial) And
                                             (Nr_CNPJ_Emitente IsNot Nothing And CStr(Nr_CNPJ_Emitente_Proprio) <> UtilitarioTexto.RemoverFormatacaoCnpjCpf(Nr_CNPJ_Filial)) And
-                                            (Nr_CNPJ_Remetente IsNot Nothing And nrcnpjremetente <> UtilitarioTexto.RemoverFormatacaoCnpjCpf(Nr_CNPJ_Filial))
+                                            (Nr_CNPJ_Remetente Is Nothing OrElse nrcnpjremetente <> UtilitarioTexto.RemoverFormatacaoCnpjCpf(Nr_CNPJ_Filial))
 
                 Dim Permite_Diferente_Filial As Boolean = _compraConfiguracaoServico.BuscarConfiguracaoCompras().BoolPermiteImportarXmlDiferenteFilial
 
@@ -388,6 +390,7 @@ Partial Public Class frm_Importar_CTe
                         MsgBox("DESTINATÁRIO/EMITENTE/REMETENTE DO CT-e DIFERENTE DA FILIAL ATUAL!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                     Else
                         MsgBox("DESTINATÁRIO/EMITENTE/REMETENTE DO CT-e DIFERENTE DA FILIAL ATUAL CONFORME CONFIGURAÇÕES DE COMPRAS, A IMPORTAÇÃO NÃO SERÁ REALIZADA!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                        Loading_Fim(False)
                         Exit Sub
                     End If
 
