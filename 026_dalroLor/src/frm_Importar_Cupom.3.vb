@@ -128,6 +128,7 @@ Partial Public Class frm_Importar_Cupom
                        "WHERE CD_PDV = " & Me.dgv_Cupom.CurrentRow.Cells("CD_PDV").Value
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Tb_CupomFiscal, LSQL)    ' Chama funcao para abrir o Banco de Dados 
                 LSQL = String.Empty
+                Try
 
                 ' If no sale matches, the wallet, payment method and salesperson boxes keep their
                 ' current contents.
@@ -164,9 +165,11 @@ Partial Public Class frm_Importar_Cupom
                     End If
                 End If
 
-                ' The recordset is closed here on both paths, whether or not a sale was found.
-                Tb_CupomFiscal.Close()
+                Finally
+                ' The recordset is closed here on every path, whether or not a sale was found.
+                If Tb_CupomFiscal.State <> ObjectStateEnum.adStateClosed Then Tb_CupomFiscal.Close()
                 Tb_CupomFiscal = Nothing
+                End Try
 
             End If
 
