@@ -9,7 +9,8 @@ Partial Public Class frm_Importar_Cupom
     ''' "" when nothing is found or an error is reported.
     ''' </summary>
     Private Function Get_Carteira() As String
-        Dim X_Tmp_RecordSet As Recordset
+        Dim X_Tmp_RecordSet As Recordset = Nothing
+        Dim X_Tmp_RecordSet_Cliente As Recordset = Nothing
         Dim X_Consulta As String
 
         Dim I As Integer
@@ -35,9 +36,8 @@ Partial Public Class frm_Importar_Cupom
 
                 X_Consulta = String.Empty
                 If .RecordCount > 0 Then
-                    ' A NULL flag fails this Boolean conversion and ends in the error handler with
-                    ' an empty result.
-                    X_Busca_Carteira_Entidade = .Fields("X_BUSCAR_CARTEIRA_ENTIDADE").Value
+                    ' A NULL flag is read as False, so the document type's portfolio is used.
+                    X_Busca_Carteira_Entidade = Not IsDBNull(.Fields("X_BUSCAR_CARTEIRA_ENTIDADE").Value) AndAlso CBool(.Fields("X_BUSCAR_CARTEIRA_ENTIDADE").Value)
 
                     If Not X_Busca_Carteira_Entidade Then
                         ' CONSULTA A CARTEIRA NO TIPO DOCUMENTO 
@@ -50,7 +50,7 @@ Partial Public Class frm_Importar_Cupom
                         End If
                     Else
 
-                        Dim X_Tmp_RecordSet_Cliente As Recordset = New Recordset
+                        X_Tmp_RecordSet_Cliente = New Recordset
                         With X_Tmp_RecordSet_Cliente
                             .ActiveConnection = CnBanco
                             .CursorLocation = CursorLocationEnum.adUseClient
@@ -112,6 +112,9 @@ Partial Public Class frm_Importar_Cupom
             ' TRATAMENTO DE ERROS
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+        Finally
+            If X_Tmp_RecordSet IsNot Nothing AndAlso X_Tmp_RecordSet.State = 1 Then X_Tmp_RecordSet.Close()
+            If X_Tmp_RecordSet_Cliente IsNot Nothing AndAlso X_Tmp_RecordSet_Cliente.State = 1 Then X_Tmp_RecordSet_Cliente.Close()
         End Try
     End Function
 
