@@ -334,7 +334,7 @@ Partial Public Class frm_Importar_Cupom
 
                 ' CDate compares the entries as dates, not as text. For example, 15/02/2024 is
                 ' later than 01/03/2023 even though it sorts lower as a string.
-                If CDate(txt_DtFinal.Text) < CDate(txt_DtInicial.Text) Then
+                If IsDate(txt_DtInicial.Text) AndAlso CDate(txt_DtFinal.Text) < CDate(txt_DtInicial.Text) Then
                     ' This only shows the icon. Because e.Cancel is not set, focus can still leave
                     ' with the range reversed.
                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_DtFinal, "A Data Final deve ser Maior que a Data Inicial.", ErrorIconAlignment.MiddleLeft)
