@@ -578,6 +578,7 @@ Partial Public Class frm_Importar_Cupom
 
     Private Sub dgv_Cupom_Item_EditingControlShowing(sender As Object, e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgv_Cupom_Item.EditingControlShowing
         ' Only column index 12 gets the decimal key filter.
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros_Decimal
         If CType(sender, DataGridView).CurrentCell.ColumnIndex = 12 Then
             AddHandler e.Control.KeyPress, AddressOf Grid_Numeros_Decimal
         End If
