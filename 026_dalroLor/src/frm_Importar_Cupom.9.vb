@@ -26,17 +26,19 @@ Partial Public Class frm_Importar_Cupom
                 Call Procedures.Abrir_RecordSet(Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, RsImpressora, strSQL)
                 strSQL = String.Empty
 
-                If RsImpressora.RecordCount = 0 Then
-                    Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Impressora, "Nenhum Registro com este Código.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
-                    ' Cancelling keeps focus in the box until a known code is entered.
-                    e.Cancel = True
-                Else
-                    lbl_Impressora.Text = RsImpressora.Fields("DS_IMPRESSORA").Value
-                    ' An empty message clears any earlier error icon.
-                    Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Impressora, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
-                End If
-
-                RsImpressora.Close()
+                Try
+                    If RsImpressora.RecordCount = 0 Then
+                        Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Impressora, "Nenhum Registro com este Código.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
+                        ' Cancelling keeps focus in the box until a known code is entered.
+                        e.Cancel = True
+                    Else
+                        lbl_Impressora.Text = RsImpressora.Fields("DS_IMPRESSORA").Value
+                        ' An empty message clears any earlier error icon.
+                        Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Impressora, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
+                    End If
+                Finally
+                    If RsImpressora.State <> ADODB.ObjectStateEnum.adStateClosed Then RsImpressora.Close()
+                End Try
 
                 RsImpressora = Nothing
                 ' Revalidates the final document number for the new printer. A fresh
