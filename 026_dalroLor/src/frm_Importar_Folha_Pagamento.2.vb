@@ -29,8 +29,8 @@ Partial Public Class frm_Importar_Folha_Pagamento
         Dim oLinha() As String
         Dim w_cpfcnpj, w_debito, w_credito, w_adiantamento, w_transferencia, w_saldo, w_dt_vencimento,
             w_naturalidade, w_tipo_folha, w_centro_custo, w_valor, w_nr_obra, w_comando As String
-        Dim w_rs As ADODB.Recordset
-        Dim w_sr As StreamReader
+        Dim w_rs As ADODB.Recordset = Nothing
+        Dim w_sr As StreamReader = Nothing
         Dim w_linha As String
         Dim w_id_folha As Long
         Dim w_cd_id_conta As String
@@ -92,8 +92,8 @@ Partial Public Class frm_Importar_Folha_Pagamento
                     w_adiantamento = 0
                     ' Columns 7 and 8 are optional, and the date and summary are read only when
                     ' the line is long enough.
-                    If oLinha.Length > 7 Then w_dt_vencimento = oLinha(7)
-                    If oLinha.Length > 8 Then w_naturalidade = oLinha(8)
+                    If oLinha.Length > 7 Then w_dt_vencimento = oLinha(7) Else w_dt_vencimento = ""
+                    If oLinha.Length > 8 Then w_naturalidade = oLinha(8) Else w_naturalidade = ""
                     'Verifica se a data é valida
                     If w_dt_vencimento.Length = 8 Then
                         If Integer.Parse(w_dt_vencimento.Substring(4, 4)) > 2000 Then  'O Ano Obrigatoriamente é Maior que 2000
@@ -207,6 +207,9 @@ Partial Public Class frm_Importar_Folha_Pagamento
 
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+        Finally
+            If w_sr IsNot Nothing Then w_sr.Close()
+            If w_rs IsNot Nothing AndAlso w_rs.State = ADODB.ObjectStateEnum.adStateOpen Then w_rs.Close()
         End Try
     End Sub
     Private Sub Carrega_Grid()
