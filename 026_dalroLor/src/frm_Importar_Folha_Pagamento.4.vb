@@ -126,7 +126,9 @@ Partial Public Class frm_Importar_Folha_Pagamento
                     Else
                         MsgBox("Nenhuma Configuração de Importação de Folha de Pagamento para a Filial Atual.", 48, My.Application.Info.Title)
 
+                        .Close()
                         Me.Dispose()
+                        Exit Sub
                     End If
 
                     .Close()
