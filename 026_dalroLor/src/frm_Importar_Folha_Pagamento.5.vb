@@ -231,6 +231,7 @@ Partial Public Class frm_Importar_Folha_Pagamento
                         '
                         ed_Configuracao.Text = .Fields.Item("CD_CONFIGURACAO").Value
                         lbl_Configuracao.Text = .Fields.Item("DS_TEXTO").Value
+                        Call Provider_Erro(frm_Principal.ErrorProvider, ed_Filial, "", ErrorIconAlignment.MiddleLeft)
                         '
                     Else
                         '
@@ -238,7 +239,7 @@ Partial Public Class frm_Importar_Folha_Pagamento
                         ' Only the configuration code and text are cleared here. The account,
                         ' history, cost centre and managerial fields keep their previous values.
                         lbl_Configuracao.Text = ""
-                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Corrente, "Nenhum Configuração para a Filial Selecionada.", ErrorIconAlignment.MiddleLeft)
+                        Call Provider_Erro(frm_Principal.ErrorProvider, ed_Filial, "Nenhum Configuração para a Filial Selecionada.", ErrorIconAlignment.MiddleLeft)
                         '
                     End If
                     '
