@@ -27,6 +27,7 @@ Partial Public Class frm_Importar_Lancamentos
             ' The single exit happens at the ErrorProvider check below.
             If Not IsNumeric(txt_Carteira.Text) Then Provider_Erro(frm_Principal.ErrorProvider, txt_Carteira, "Código da Carteira é Obrigatório.", ErrorIconAlignment.MiddleLeft)
             If Not IsNumeric(txt_FrPagto.Text) Then Provider_Erro(frm_Principal.ErrorProvider, txt_FrPagto, "Código da Forma de Pagamento é Obrigatório.", ErrorIconAlignment.MiddleLeft)
+            If Not IsNumeric(txt_Frete.Text) Then Provider_Erro(frm_Principal.ErrorProvider, txt_Frete, "Código do Frete é Obrigatório.", ErrorIconAlignment.MiddleLeft)
 
             If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) Then
                 MsgBox("Existem Campos que ainda não Foram Válidados. Favor Corrigir!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
@@ -169,7 +170,7 @@ Partial Public Class frm_Importar_Lancamentos
                 End With
                 ' Reads the temporary rows after the deletes and updates above, so only the kept
                 ' rows become items.
-                Pesquisa_SQL = "SELECT CD_LANCAMENTO, CD_ITEM, DS_OBS, CD_IMPORTACAO, CD_MATERIAL, NR_QUANTIDADE, CD_CENTRO_CUSTO,VL_CUSTO, VL_TOTAL, CD_CONTA_GERENCIAL  FROM DBO.TMP_IMPORTAR_LANCAMENTOS WHERE (CD_USUARIO = " & Codigo_Usuario & ")"
+                Pesquisa_SQL = "SELECT CD_LANCAMENTO, CD_ITEM, DS_OBS, CD_IMPORTACAO, CD_MATERIAL, NR_QUANTIDADE, CD_CENTRO_CUSTO,VL_CUSTO, VL_TOTAL, CD_CONTA_GERENCIAL  FROM DBO.TMP_IMPORTAR_LANCAMENTOS WHERE (CD_USUARIO = " & Codigo_Usuario & ") ORDER BY CD_IMPORTACAO, CD_ITEM"
                 Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, Rst_Importar, Pesquisa_SQL)
                 Pesquisa_SQL = String.Empty
 
@@ -406,6 +407,8 @@ Partial Public Class frm_Importar_Lancamentos
                         Loop
                     End If
 
+                    If Rst_Saldo.State = 1 Then Rst_Saldo.Close()
+                    If Rst_Cotacao.State = 1 Then Rst_Cotacao.Close()
                     Rst_Cotacao = Nothing
 
 
