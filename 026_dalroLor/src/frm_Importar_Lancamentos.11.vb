@@ -201,7 +201,7 @@ Partial Public Class frm_Importar_Lancamentos
                                    "CD_EMPRESA, " &
                                    txt_FrPagto.Text & ", " &
                                    txt_Carteira.Text & ", " &
-                                   Cd_Status_Rg_Atualizada & ", " &
+                                   If(IsNumeric(Cd_Status_Rg_Atualizada), Cd_Status_Rg_Atualizada, "NULL") & ", " &
                                    txt_Frete.Text & ", " &
                                    Codigo_Usuario & ", " &
                                    Codigo_Usuario & ", " &
@@ -470,7 +470,7 @@ Partial Public Class frm_Importar_Lancamentos
                                 ' With this box checked, the stock nature comes from the material.
                                 ' A True result from Verifica_UF_Filial_Entidade selects
                                 ' CD_CME_DUF, and a False one selects CD_CME_FUF.
-                                If X_Natureza_Servico.Checked = True Then
+                                If X_Natureza_Produto.Checked = True Then
 
                                     Dim Verifica_Estado As Boolean = Verifica_UF_Filial_Entidade(Codigo_Filial, txt_Cliente.Text)
 
