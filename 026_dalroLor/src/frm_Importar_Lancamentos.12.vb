@@ -70,10 +70,9 @@ Partial Public Class frm_Importar_Lancamentos
             If Not IsNumeric(codigoImportacao) Then Exit Sub
 
             Dim Rst_Importar_Lancamentos As New Recordset
-            Dim TotalRegistrosTemp As Integer = Funcoes.retornarValorConsulta(Of Integer)($"SELECT COUNT(CD_IMPORTACAO) FROM TMP_IMPORTAR_LANCAMENTOS WHERE CD_USUARIO = {Codigo_Usuario} AND CD_IMPORTACAO IS NOT NULL", 0, False)
+            Dim TotalRegistrosTemp As Integer = Funcoes.retornarValorConsulta(Of Integer)($"SELECT COUNT(DISTINCT CD_IMPORTACAO) FROM TMP_IMPORTAR_LANCAMENTOS WHERE CD_USUARIO = {Codigo_Usuario} AND CD_IMPORTACAO IS NOT NULL", 0, False)
 
-            ' Counts rows, not documents. Two items from the same order also give a count of 2 and
-            ' block instalment generation.
+            ' Counts distinct documents, not rows. Several items from the same order count once.
             If TotalRegistrosTemp > 1 Then
                 MsgBox("As Parcelas Financeiras não podem ser Importadas!" & vbNewLine & "Foram Selecionados mais de um Lançamento.", vbExclamation, My.Application.Info.Title)
                 Exit Sub
@@ -111,7 +110,7 @@ Partial Public Class frm_Importar_Lancamentos
                 ' Cuts the quotient to two decimals without rounding, at the decimal comma's
                 ' position plus two, so this expects a culture whose decimal separator is a comma.
                 ' With 100 split over 3 instalments, 33.333… becomes 33.33.
-                valorParcela = CDbl(Strings.Left(CStr(valorParcela), InStr(1, Strings.Format(valorParcela, "Standard"), ",") + 2))
+                valorParcela = CDbl(Strings.Left(CStr(valorParcela), InStr(1, Strings.Format(valorParcela, "0.00"), ",") + 2))
                 ' Whatever the truncation dropped is kept as the remainder. With 100 over 3 that
                 ' is 100 - 99.99 = 0.01.
                 Dim valorDiferenca As Double = CDbl(Strings.Format((_valorGerarParcelas - (valorParcela * rsParcelas.RecordCount)), "0.00"))
@@ -139,6 +138,7 @@ Partial Public Class frm_Importar_Lancamentos
                         rsParcelas.MoveNext()
                     End While
                 End If
+                rsParcelas.Close()
             Else
                 With Rst_Importar_Lancamentos
                     .ActiveConnection = CnBanco : .CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -152,7 +152,7 @@ Partial Public Class frm_Importar_Lancamentos
 
                     If .RecordCount > 0 Then
                         valorParcela = _valorGerarParcelas / .RecordCount
-                        valorParcela = CDbl(Strings.Left(CStr(valorParcela), InStr(1, Strings.Format(valorParcela, "Standard"), ",") + 2))
+                        valorParcela = CDbl(Strings.Left(CStr(valorParcela), InStr(1, Strings.Format(valorParcela, "0.00"), ",") + 2))
                         valorDiferenca = CDbl(Strings.Format((_valorGerarParcelas - (valorParcela * .RecordCount)), "0.00"))
                     End If
 
