@@ -83,13 +83,14 @@ Partial Public Class frm_Importar_Lancamentos
     ''' rows from earlier loads stay and are renumbered together with the new ones.
     ''' </summary>
     Public Sub Get_Notas_Faturamento()
+        Dim Dt As ADODB.RecordsetClass = Nothing
         Try
             If Codigo_Pesquisado = 0 Then Exit Sub
 
             st_Pesquisa.Text = "Aguarde... Buscando Notas de Venda."
             Application.DoEvents()
 
-            Dim Dt As New ADODB.RecordsetClass
+            Dt = New ADODB.RecordsetClass
             Dim sSql As String = ""
 
             With Dt
@@ -107,6 +108,7 @@ Partial Public Class frm_Importar_Lancamentos
             Codigo_Pesquisado = 0
             sSql = String.Empty
 
+            Dim x_Cabecalho As Boolean = Dt.RecordCount > 0
             If Dt.RecordCount > 0 Then
 
 
@@ -155,7 +157,7 @@ Partial Public Class frm_Importar_Lancamentos
 
             ' lbl_Codigo holds a number only once a header has been shown, and items are staged
             ' only in that case.
-            If IsNumeric(lbl_Codigo.Text) Then
+            If x_Cabecalho AndAlso IsNumeric(lbl_Codigo.Text) Then
                 st_Pesquisa.Text = "Aguarde... Buscando Itens da Nota."
                 Application.DoEvents()
 
@@ -245,6 +247,7 @@ Partial Public Class frm_Importar_Lancamentos
             st_Pesquisa.Text = "Pronto."
 
         Catch ex As Exception
+            If Dt IsNot Nothing AndAlso Dt.State = ObjectStateEnum.adStateOpen Then Dt.Close()
             Trata_Erros(ex.Message & vbNewLine & _
                         "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, Name, Nothing)
         End Try
@@ -281,6 +284,7 @@ Partial Public Class frm_Importar_Lancamentos
             ' below filters on it, and it is cleared only after that query opens.
             sSql = String.Empty
 
+            Dim x_Cabecalho As Boolean = Dt.RecordCount > 0
             If Dt.RecordCount > 0 Then
 
 
@@ -318,7 +322,7 @@ Partial Public Class frm_Importar_Lancamentos
             End If
             Dt.Close()
 
-            If IsNumeric(lbl_Codigo.Text) Then
+            If x_Cabecalho AndAlso IsNumeric(lbl_Codigo.Text) Then
                 ' After the Close above, the state is already closed, so this check does not close
                 ' it again. The same recordset is then reopened for the item query.
                 If Dt.State = ObjectStateEnum.adStateOpen Then Dt.Close()
