@@ -115,10 +115,9 @@ Partial Public Class frm_Importar_Lancamentos
                 txt_Cliente.Text = Dt.Fields("CD_CLIENTE").Value
                 lbl_Cliente.Text = Dt.Fields("DS_CLIENTE").Value
 
-                ' Carrier fields are written only when the column is not null; otherwise they keep
-                ' whatever text they already had.
-                If Not IsDBNull(Dt.Fields("CD_TRANSPORTADOR").Value) Then txt_Transportador.Text = Dt.Fields("CD_TRANSPORTADOR").Value
-                If Not IsDBNull(Dt.Fields("DS_TRANSPORTADOR").Value) Then lbl_Transportador.Text = Dt.Fields("DS_TRANSPORTADOR").Value
+                ' A null carrier shows as empty text.
+                txt_Transportador.Text = IIf(IsDBNull(Dt.Fields("CD_TRANSPORTADOR").Value), "", Dt.Fields("CD_TRANSPORTADOR").Value)
+                lbl_Transportador.Text = IIf(IsDBNull(Dt.Fields("DS_TRANSPORTADOR").Value), "", Dt.Fields("DS_TRANSPORTADOR").Value)
 
                 lbl_Cidade.Text = Dt.Fields("DS_CIDADE_CLIENTE").Value & "/" & Dt.Fields("DS_UF_CLIENTE").Value
                 lbl_CNPJ.Text = Dt.Fields("NR_CPFCNPJ_CLIENTE").Value
@@ -137,8 +136,8 @@ Partial Public Class frm_Importar_Lancamentos
                 txt_Vendedor.Text = Dt.Fields("CD_VENDEDOR").Value
                 lbl_Vendedor.Text = Dt.Fields("DS_VENDEDOR").Value
 
-                If Not IsDBNull(Dt.Fields("CD_TRANSPORTADOR_REDESPACHO").Value) Then txt_Transportador_Redespacho.Text = Dt.Fields("CD_TRANSPORTADOR_REDESPACHO").Value
-                If Not IsDBNull(Dt.Fields("DS_TRANSPORTADOR_REDESPACHO").Value) Then lbl_Transportador_Redespacho.Text = Dt.Fields("DS_TRANSPORTADOR_REDESPACHO").Value
+                txt_Transportador_Redespacho.Text = IIf(IsDBNull(Dt.Fields("CD_TRANSPORTADOR_REDESPACHO").Value), "", Dt.Fields("CD_TRANSPORTADOR_REDESPACHO").Value)
+                lbl_Transportador_Redespacho.Text = IIf(IsDBNull(Dt.Fields("DS_TRANSPORTADOR_REDESPACHO").Value), "", Dt.Fields("DS_TRANSPORTADOR_REDESPACHO").Value)
 
                 txt_Frete.Text = Dt.Fields("CD_FRETE").Value
                 txt_DescCampo = ""

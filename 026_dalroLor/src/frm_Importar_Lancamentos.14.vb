@@ -45,6 +45,7 @@ Partial Public Class frm_Importar_Lancamentos
             Codigo_Pesquisado = 0
             strSql = String.Empty
 
+            Dim x_Cabecalho As Boolean = rst_Registro.RecordCount > 0
             If rst_Registro.RecordCount > 0 Then
 
                 ' These columns are read without a DBNull check. A null in any of them fails the
@@ -53,14 +54,18 @@ Partial Public Class frm_Importar_Lancamentos
 
                 lbl_Cliente.Text = rst_Registro.Fields("DS_ENTIDADE").Value
 
-                ' Carrier fields are only written when present, so an invoice without a carrier
-                ' leaves whatever text the boxes already held.
+                ' Carrier fields are only written when present. An invoice without a carrier
+                ' clears the boxes.
                 If Not (IsDBNull(rst_Registro.Fields("CD_TRANSPORTADOR").Value)) Then
                     txt_Transportador.Text = rst_Registro.Fields("CD_TRANSPORTADOR").Value
+                Else
+                    txt_Transportador.Text = ""
                 End If
 
                 If Not (IsDBNull(rst_Registro.Fields("DS_TRANSPORTADOR").Value)) Then
                     lbl_Transportador.Text = rst_Registro.Fields("DS_TRANSPORTADOR").Value
+                Else
+                    lbl_Transportador.Text = ""
                 End If
 
                 lbl_Cidade.Text = rst_Registro.Fields("DS_CIDADE_ENTIDADE").Value & "/" & rst_Registro.Fields("DS_UF_ENTIDADE").Value
@@ -87,10 +92,14 @@ Partial Public Class frm_Importar_Lancamentos
 
                 If Not (IsDBNull(rst_Registro.Fields("CD_TRANSPORTADOR_REDESPACHO").Value)) Then
                     txt_Transportador_Redespacho.Text = rst_Registro.Fields("CD_TRANSPORTADOR_REDESPACHO").Value
+                Else
+                    txt_Transportador_Redespacho.Text = ""
                 End If
 
                 If Not (IsDBNull(rst_Registro.Fields("DS_TRANSPORTADOR_REDESPACHO").Value)) Then
                     lbl_Transportador_Redespacho.Text = rst_Registro.Fields("DS_TRANSPORTADOR_REDESPACHO").Value
+                Else
+                    lbl_Transportador_Redespacho.Text = ""
                 End If
 
                 txt_Frete.Text = rst_Registro.Fields("CD_FRETE").Value
@@ -114,7 +123,7 @@ Partial Public Class frm_Importar_Lancamentos
 
             ' lbl_Codigo is filled from CD_NOTA above and is concatenated into SQL below. The
             ' numeric test keeps a blank or descriptive label from reaching the statements.
-            If IsNumeric(lbl_Codigo.Text) Then
+            If x_Cabecalho AndAlso IsNumeric(lbl_Codigo.Text) Then
 
                 st_Pesquisa.Text = "Aguarde... Buscando Itens da Nota."
 

@@ -58,13 +58,18 @@ Partial Public Class frm_Importar_Lancamentos
                     lbl_Carteira.Text = .Fields("DS_CARTEIRA").Value
                     txt_FrPagto.Text = .Fields("CD_FORMA_PAGAMENTO").Value
                     lbl_FrPagto.Text = .Fields("DS_FORMA_PAGAMENTO").Value
-                    ' Carrier and currency are only overwritten when the invoice has them;
-                    ' otherwise the boxes keep their current text.
+                    ' An invoice without a carrier clears the carrier boxes. Currency is only
+                    ' overwritten when the invoice has it; otherwise the boxes keep their current
+                    ' text.
                     If IsNumeric(.Fields("CD_TRANSPORTADOR").Value) Then
                         txt_Transportador.Text = .Fields("CD_TRANSPORTADOR").Value
+                    Else
+                        txt_Transportador.Text = ""
                     End If
                     If Not IsDBNull(.Fields("DS_TRANSPORTADOR").Value) Then
                         lbl_Transportador.Text = .Fields("DS_TRANSPORTADOR").Value
+                    Else
+                        lbl_Transportador.Text = ""
                     End If
 
                     If IsNumeric(.Fields("CD_MOEDA").Value) Then
