@@ -19,14 +19,16 @@ Partial Public Class frm_Importar_Lancamentos
 
 
     Public Sub Get_Pedidos()
+        Dim rst01 As ADODB.Recordset = Nothing
         Try
             If Variaveis.Codigo_Pesquisado = 0 Then Exit Sub
 
             st_Pesquisa.Text = "Aguarde... Buscando Pedido."
             Application.DoEvents()
 
-            Dim rst01 As New ADODB.Recordset
+            rst01 = New ADODB.Recordset
             Dim Motivo As String = ""
+            Dim Pedido_Encontrado As Boolean = False
 
             With rst01
                 .ActiveConnection = ConexaoBd.CnBanco
@@ -38,8 +40,9 @@ Partial Public Class frm_Importar_Lancamentos
                 Variaveis.Codigo_Pesquisado = 0
                 Motivo = String.Empty
                 ' When no row matches, the screen keeps its previous contents, and the steps below
-                ' run for whatever code lbl_Codigo already shows.
+                ' are skipped.
                 If .RecordCount > 0 Then
+                    Pedido_Encontrado = True
                     ' Columns read without a DBNull check must not be null. A null here fails the
                     ' conversion, the handler below reports it, and the rest of the load is
                     ' skipped.
@@ -159,8 +162,9 @@ Partial Public Class frm_Importar_Lancamentos
 
             rst01 = Nothing
 
-            ' Items and services load only when a numeric order code is on screen.
-            If IsNumeric(lbl_Codigo.Text) Then
+            ' Items and services load only when the searched order was found and a numeric order
+            ' code is on screen.
+            If Pedido_Encontrado AndAlso IsNumeric(lbl_Codigo.Text) Then
 
                 '//Itens do Pedido
                 st_Pesquisa.Text = "Aguarde... Buscando Itens do Pedido."
@@ -342,6 +346,7 @@ Partial Public Class frm_Importar_Lancamentos
             st_Pesquisa.Text = "Pronto."
 
         Catch ex As Exception
+            If rst01 IsNot Nothing AndAlso rst01.State <> ObjectStateEnum.adStateClosed Then rst01.Close()
             ' Rows already inserted into the staging table stay there when a later step fails.
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
