@@ -202,6 +202,7 @@ Partial Public Class frm_Importar_Lancamentos
 
             Dim Rst_Importar_Lancamentos As New Recordset
             Dim Sql As String = ""
+            Dim x_Cabecalho As Boolean = False
             With Rst_Importar_Lancamentos
                 .ActiveConnection = CnBanco : .CursorLocation = ADODB.CursorLocationEnum.adUseClient
                 Sql = "SELECT *  " &
@@ -214,6 +215,7 @@ Partial Public Class frm_Importar_Lancamentos
                 Codigo_Pesquisado = 0
                 Sql = String.Empty
 
+                x_Cabecalho = .RecordCount > 0
                 If .RecordCount > 0 Then
                     If IsNumeric(.Fields("CD_ENTIDADE").Value) Then txt_Cliente.Text = .Fields("CD_ENTIDADE").Value
 
@@ -260,7 +262,7 @@ Partial Public Class frm_Importar_Lancamentos
             Rst_Importar_Lancamentos = Nothing
 
             ' Items and services are loaded only when a quote was found and its code was shown.
-            If IsNumeric(lbl_Codigo.Text) Then
+            If x_Cabecalho AndAlso IsNumeric(lbl_Codigo.Text) Then
                 st_Pesquisa.Text = "Aguarde... Buscando Itens do Orçamento."
 
                 Application.DoEvents()

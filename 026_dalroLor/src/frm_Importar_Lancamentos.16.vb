@@ -10,6 +10,7 @@ Partial Public Class frm_Importar_Lancamentos
 
             Dim RS As New ADODB.Recordset
             Dim SQL As String = ""
+            Dim x_Cabecalho As Boolean = False
 
             With RS
                 .ActiveConnection = ConexaoBd.CnBanco
@@ -25,8 +26,9 @@ Partial Public Class frm_Importar_Lancamentos
                 ' consumed once even if a later step throws.
                 Variaveis.Codigo_Pesquisado = 0
                 SQL = String.Empty
-                ' If no row matches, the header labels keep their previous text. The IsNumeric
-                ' check below then sees whatever code lbl_Codigo already held.
+                ' If no row matches, the header labels keep their previous text and the import
+                ' below is skipped.
+                x_Cabecalho = .RecordCount > 0
                 If .RecordCount > 0 Then
                     lbl_Cliente.Text = .Fields("DS_ENTIDADE").Value
                     lbl_Cidade.Text = .Fields("DS_CIDADE_ENTIDADE").Value & "/" & .Fields("DS_UF_ENTIDADE").Value
@@ -41,9 +43,9 @@ Partial Public Class frm_Importar_Lancamentos
                 End If
                 .Close()
             End With
-            ' Lines are imported only when lbl_Codigo holds a number. That text is also joined
-            ' straight into the SQL below.
-            If IsNumeric(lbl_Codigo.Text) Then
+            ' Lines are imported only when the requisition was found and lbl_Codigo holds a
+            ' number. That text is also joined straight into the SQL below.
+            If x_Cabecalho AndAlso IsNumeric(lbl_Codigo.Text) Then
 
 
                 st_Pesquisa.Text = "Aguarde... Buscando Itens da Requisição."
@@ -115,6 +117,7 @@ Partial Public Class frm_Importar_Lancamentos
 
             Dim RS As New ADODB.Recordset
             Dim SQL As String = ""
+            Dim x_Cabecalho As Boolean = False
 
             With RS
                 .ActiveConnection = ConexaoBd.CnBanco
@@ -125,6 +128,7 @@ Partial Public Class frm_Importar_Lancamentos
 
                 Variaveis.Codigo_Pesquisado = 0
                 SQL = String.Empty
+                x_Cabecalho = .RecordCount > 0
                 If .RecordCount > 0 Then
                     lbl_Cliente.Text = .Fields("DS_CLIENTE").Value
                     lbl_Cidade.Text = .Fields("DS_CIDADE_CLIENTE").Value & "/" & .Fields("DS_UF_CLIENTE").Value
@@ -150,7 +154,7 @@ Partial Public Class frm_Importar_Lancamentos
                 End If
                 .Close()
             End With
-            If IsNumeric(lbl_Codigo.Text) Then
+            If x_Cabecalho AndAlso IsNumeric(lbl_Codigo.Text) Then
 
                 st_Pesquisa.Text = "Aguarde... Buscando Produtos da Ordem de Serviço."
                 Application.DoEvents()
@@ -207,6 +211,7 @@ Partial Public Class frm_Importar_Lancamentos
 
             Dim RS As New ADODB.Recordset
             Dim SQL As String = ""
+            Dim x_Cabecalho As Boolean = False
 
             With RS
                 .ActiveConnection = ConexaoBd.CnBanco
@@ -218,6 +223,7 @@ Partial Public Class frm_Importar_Lancamentos
                 ' Codigo_Pesquisado is kept until after Close, unlike the other imports, because
                 ' the order code is still needed below to record it in Cd_Importadores.
                 SQL = String.Empty
+                x_Cabecalho = .RecordCount > 0
                 If .RecordCount > 0 Then
                     lbl_Cliente.Text = .Fields("DS_CLIENTE").Value
                     lbl_Cidade.Text = .Fields("DS_CIDADE_CLIENTE").Value & "/" & .Fields("DS_UF_CLIENTE").Value
@@ -261,7 +267,7 @@ Partial Public Class frm_Importar_Lancamentos
                 .Close()
                 Variaveis.Codigo_Pesquisado = 0
             End With
-            If IsNumeric(lbl_Codigo.Text) Then
+            If x_Cabecalho AndAlso IsNumeric(lbl_Codigo.Text) Then
 
 
                 st_Pesquisa.Text = "Aguarde... Buscando Produtos da Ordem de Serviço."

@@ -71,6 +71,7 @@ Partial Public Class frm_Importar_Lancamentos
 
             Dim RsBusca As New ADODB.RecordsetClass
             Dim XSQL As String = ""
+            Dim x_Cabecalho As Boolean = False
 
             With RsBusca
                 .ActiveConnection = CnBanco
@@ -80,6 +81,7 @@ Partial Public Class frm_Importar_Lancamentos
                 Codigo_Pesquisado = 0
                 XSQL = String.Empty
 
+                x_Cabecalho = .RecordCount > 0
                 If .RecordCount > 0 Then
                     ' Unless the form was opened with the bypass flag, the user must authorize the
                     ' quotation when it has no authorizing user or when its status is 5. Refusing
@@ -121,9 +123,9 @@ Partial Public Class frm_Importar_Lancamentos
             End With
             RsBusca = Nothing
 
-            ' Items are imported only when the code label is numeric. If the query found no
-            ' quotation, the label keeps its earlier content.
-            If IsNumeric(Me.lbl_Codigo.Text) Then
+            ' Items are imported only when the query found the quotation and the code label is
+            ' numeric.
+            If x_Cabecalho AndAlso IsNumeric(Me.lbl_Codigo.Text) Then
                 st_Pesquisa.Text = "Aguarde... Buscando Itens da Cotação."
                 Application.DoEvents()
 
@@ -181,6 +183,7 @@ Partial Public Class frm_Importar_Lancamentos
 
             Dim RsBusca As New ADODB.Recordset
             Dim XSQL As String = ""
+            Dim x_Cabecalho As Boolean = False
 
             With RsBusca
                 .ActiveConnection = CnBanco
@@ -191,6 +194,7 @@ Partial Public Class frm_Importar_Lancamentos
                 Codigo_Pesquisado = 0
                 XSQL = String.Empty
 
+                x_Cabecalho = .RecordCount > 0
                 If .RecordCount > 0 Then
                     If cmb_Tipo.Text = "ORDEM DE COMPRA" Then
                         ' Keeps the order's payment form in a field of its own, but only when
@@ -232,7 +236,7 @@ Partial Public Class frm_Importar_Lancamentos
             End With
             RsBusca = Nothing
 
-            If IsNumeric(Me.lbl_Codigo.Text) Then
+            If x_Cabecalho AndAlso IsNumeric(Me.lbl_Codigo.Text) Then
                 st_Pesquisa.Text = "Aguarde... Buscando Itens da Ordem de Compra."
                 Application.DoEvents()
 

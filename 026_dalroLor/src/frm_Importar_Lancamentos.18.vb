@@ -27,6 +27,7 @@ Partial Public Class frm_Importar_Lancamentos
             Dim Tb_Pedidos As New ADODB.RecordsetClass
 
             Dim X_Buscar As String = ""
+            Dim x_Cabecalho As Boolean = False
 
             With Tb_Pedidos
 
@@ -46,6 +47,7 @@ Partial Public Class frm_Importar_Lancamentos
 
                 X_Buscar = String.Empty
 
+                x_Cabecalho = .RecordCount > 0
                 If .RecordCount > 0 Then
 
                     lbl_Cliente.Text = .Fields("DS_FORNECEDOR").Value
@@ -101,7 +103,7 @@ Partial Public Class frm_Importar_Lancamentos
 
             '<<<<<<<<<<<ATUALIZAR ITENS
 
-            If IsNumeric(lbl_Codigo.Text) Then
+            If x_Cabecalho AndAlso IsNumeric(lbl_Codigo.Text) Then
 
                 st_Pesquisa.Text = "Aguarde... Buscando Itens da NF Compra."
                 Application.DoEvents()
