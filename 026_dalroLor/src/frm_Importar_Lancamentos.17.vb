@@ -13,6 +13,7 @@ Partial Public Class frm_Importar_Lancamentos
             X_SQL = "SELECT * FROM DBO.TMP_IMPORTAR_LANCAMENTOS WHERE (CD_USUARIO = " & Codigo_Usuario & ") "
             Dim X_Cd_Vendedor_Indicador As String = String.Empty
             Dim X_Lista_Lancamentos As String = String.Empty
+            Dim X_Primeira_Linha As Boolean = True
             For Each X_Cd_Lancamento As String In Cd_Lancamentos
                 ' The first code opens " AND ( " and each later one adds " OR ", so the list must
                 ' hold at least one code. For codes 10 and 12 the filter becomes AND (
@@ -33,10 +34,10 @@ Partial Public Class frm_Importar_Lancamentos
                         Else
                             X_Cd_Vendedor_Indicador = .Fields("CD_VENDEDOR_INDICADOR").Value
                         End If
-                        ' While the box is still empty, each row's code is copied into it. A blank
-                        ' referrer on an early row therefore lets the next non-blank one be taken
-                        ' rather than counted as a mismatch.
-                        If Trim(Me.txt_Vendedor_Indicador_Venda.Text) = "" Then
+                        ' If the box is empty, the first row's code is copied into it. A blank
+                        ' referrer on the first row is then compared against the later rows, so a
+                        ' later non-blank one counts as a mismatch.
+                        If X_Primeira_Linha AndAlso Trim(Me.txt_Vendedor_Indicador_Venda.Text) = "" Then
                             Me.txt_Vendedor_Indicador_Venda.Text = X_Cd_Vendedor_Indicador
                             If Trim(X_Cd_Vendedor_Indicador) <> "" Then
                                 Me.lbl_Vendedor_Indicador_Venda.Text = Funcoes.Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, "DS_ENTIDADE", "TBL_ENTIDADES", "CD_ENTIDADE = " & X_Cd_Vendedor_Indicador, "", "")
@@ -49,6 +50,7 @@ Partial Public Class frm_Importar_Lancamentos
                                 Exit While
                             End If
                         End If
+                        X_Primeira_Linha = False
                         .MoveNext()
                     End While
                 End If
@@ -91,6 +93,7 @@ Partial Public Class frm_Importar_Lancamentos
                         Centra_Pesquisa_Sem_Maximizar(frm_Autoriza_Credito)
                         If Not X_Autorizou_Credito Then
                             MsgBox("É necessário autorizar a Cotação para Gerar/Importar a Ordem de Compra.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                            .Close()
                             Exit Sub
                         End If
                     End If
