@@ -308,7 +308,7 @@ Partial Public Class frm_Importar_Lancamentos
 
                     ' This must run after the INSERT and before the UPDATE below. It removes only
                     ' the original rows (non-NULL CD_LANCAMENTO), leaving the merged ones.
-                    CnBanco.Execute("DELETE FROM DBO.TMP_IMPORTAR_LANCAMENTOS WHERE CD_LANCAMENTO IS NOT NULL")
+                    CnBanco.Execute(String.Format("DELETE FROM DBO.TMP_IMPORTAR_LANCAMENTOS WHERE CD_USUARIO = {0} AND CD_LANCAMENTO IS NOT NULL", Codigo_Usuario))
                     ' The merged rows are marked with 0 so they are no longer NULL. A second
                     ' grouping then treats them as originals.
                     CnBanco.Execute(String.Format("UPDATE DBO.TMP_IMPORTAR_LANCAMENTOS SET CD_LANCAMENTO = 0 WHERE CD_USUARIO = {0} AND CD_LANCAMENTO IS NULL", Codigo_Usuario))
