@@ -271,11 +271,13 @@ Partial Public Class frm_Importar_Lancamentos
 
                     Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Name, 0, CN, sql)
                     sql = String.Empty
-                    ' Unlike the portfolio, an unknown payment method shows the error but does not
-                    ' cancel, so focus can move on.
+                    ' As with the portfolio, an unknown payment method shows the error, clears the
+                    ' description and cancels, so focus stays in the field.
                     If CN.RecordCount = 0 Then
                         Call Provider_Erro(frm_Principal.ErrorProvider,
                                            txt_FrPagto, "Nenhuma Forma de Pagamento com este Código", ErrorIconAlignment.MiddleLeft)
+                        lbl_FrPagto.Text = ""
+                        e.Cancel = True
                     Else
                         lbl_FrPagto.Text = CN.Fields("DS_FORMA_PAGAMENTO").Value
                         Call Provider_Erro(frm_Principal.ErrorProvider,
