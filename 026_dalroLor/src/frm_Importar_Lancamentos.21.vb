@@ -268,7 +268,11 @@ Partial Public Class frm_Importar_Lancamentos
 
                     SQL = String.Empty
 
-                    lbl_Vendedor_Indicador_Venda.Text = RsTemp2.Fields("DS_ENTIDADE").Value
+                    If RsTemp2.RecordCount > 0 Then
+                        lbl_Vendedor_Indicador_Venda.Text = RsTemp2.Fields("DS_ENTIDADE").Value
+                    Else
+                        lbl_Vendedor_Indicador_Venda.Text = ""
+                    End If
 
                     RsTemp2.Close()
 
@@ -349,10 +353,10 @@ Partial Public Class frm_Importar_Lancamentos
 
 
                 ' Accepts only salespeople allowed in this branch. A null DS_FILIAIS_ACESSO means
-                ' every branch, otherwise the branch must equal the list or appear in a
-                ' ';'-separated list. For example, Codigo_Filial "2" with list "1;2;3" matches
-                ' through '%;2%'.
-                SQL = "SELECT DS_ENTIDADE FROM DBO.TBL_ENTIDADES WHERE CD_ENTIDADE = " & txt_Vendedor_Indicador_Venda.Text & " AND X_VENDEDOR = 1 AND (DS_FILIAIS_ACESSO IS NULL OR DS_FILIAIS_ACESSO = '" & Codigo_Filial & "' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "%' OR DS_FILIAIS_ACESSO LIKE '%" & Codigo_Filial & ";%')"
+                ' every branch, otherwise the branch must equal the list or appear as a whole
+                ' item in a ';'-separated list. For example, Codigo_Filial "2" with list "1;2;3"
+                ' matches through ';1;2;3;' LIKE '%;2;%'.
+                SQL = "SELECT DS_ENTIDADE FROM DBO.TBL_ENTIDADES WHERE CD_ENTIDADE = " & txt_Vendedor_Indicador_Venda.Text & " AND X_VENDEDOR = 1 AND (DS_FILIAIS_ACESSO IS NULL OR DS_FILIAIS_ACESSO = '" & Codigo_Filial & "' OR ';' + DS_FILIAIS_ACESSO + ';' LIKE '%;" & Codigo_Filial & ";%')"
 
                 Call Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst_Vendedor, SQL)
 
