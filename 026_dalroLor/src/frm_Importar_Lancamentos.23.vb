@@ -144,9 +144,8 @@ Partial Public Class frm_Importar_Lancamentos
                                             st_Pesquisa.Text = "Aguarde... Atualizando Quantidades a Importar."
                                             System.Windows.Forms.Application.DoEvents()
 
-                                            ' Service rows are matched on launch and material
-                                            ' only, without CD_ITEM_CADASTRO. Every temp row with
-                                            ' that material in the launch therefore gets the same
+                                            ' Service rows are matched on launch, item and
+                                            ' material, so each service item gets its own
                                             ' invoiced total.
                                             _ComandoSql = "UPDATE DBO.TMP_IMPORTAR_LANCAMENTOS" &
                                                           " SET NR_QUANTIDADE_FATURADA = " & Replace(rs_x.Fields("NR_QUANTIDADE").Value, ",", ".") &
@@ -154,6 +153,7 @@ Partial Public Class frm_Importar_Lancamentos
                                                           ", NR_QUANTIDADE_FATURAR = NR_QUANTIDADE - " & Replace(rs_x.Fields("NR_QUANTIDADE").Value, ",", ".") &
                                                           " WHERE CD_USUARIO = " & Codigo_Usuario &
                                                           " AND CD_LANCAMENTO = " & .Fields("CD_PEDIDO").Value &
+                                                          " AND CD_ITEM_CADASTRO = " & .Fields("CD_ITEM").Value &
                                                           " AND CD_MATERIAL = " & rs_x.Fields("CD_MATERIAL").Value
                                             ConexaoBd.CnBanco.Execute(_ComandoSql)
 
@@ -164,6 +164,7 @@ Partial Public Class frm_Importar_Lancamentos
                                                           " WHERE NR_QUANTIDADE_SALDO <= 0" &
                                                           " AND CD_USUARIO = " & Codigo_Usuario &
                                                           " AND CD_LANCAMENTO = " & rs_x.Fields("CD_PEDIDO").Value &
+                                                          " AND CD_ITEM_CADASTRO = " & rs_x.Fields("CD_ITEM").Value &
                                                           " AND CD_MATERIAL = " & rs_x.Fields("CD_MATERIAL").Value
                                             ConexaoBd.CnBanco.Execute(_ComandoSql)
 
@@ -183,6 +184,7 @@ Partial Public Class frm_Importar_Lancamentos
                         .Close()
                     End With
 
+                    If rs_x.State = 1 Then rs_x.Close()
                     rs = Nothing
 
                 Case "ORÇAMENTOS"
@@ -261,8 +263,8 @@ Partial Public Class frm_Importar_Lancamentos
 
                                 'Serviços
                                 If .State = 1 Then .Close()
-                                ' Budget services are summed separately and matched on budget and
-                                ' material only, without the item key.
+                                ' Budget services are summed separately and matched on budget,
+                                ' item and material.
                                 _ComandoSql = "SELECT CD_ORCAMENTO, CD_ITEM, CD_MATERIAL, SUM(NR_QUANTIDADE_FATURADA) AS NR_QUANTIDADE FROM SEL_ORCAMENTOS_SERVICOS_FATURAMENTO WHERE CD_STATUS_NF = 2 AND CD_ORCAMENTO = " & rs_x.Fields("CD_LANCAMENTO").Value &
                                             " GROUP BY CD_ORCAMENTO, CD_ITEM, CD_MATERIAL"
                                 .Open(_ComandoSql, , CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockPessimistic)
@@ -280,6 +282,7 @@ Partial Public Class frm_Importar_Lancamentos
                                                       ", NR_QUANTIDADE_FATURAR = NR_QUANTIDADE - " & Replace(rs_y.Fields("NR_QUANTIDADE").Value, ",", ".") &
                                                       " WHERE CD_USUARIO = " & Codigo_Usuario &
                                                       " AND CD_LANCAMENTO = " & rs_y.Fields("CD_ORCAMENTO").Value &
+                                                      " AND CD_ITEM_CADASTRO = " & rs_y.Fields("CD_ITEM").Value &
                                                       " AND CD_MATERIAL = " & rs_y.Fields("CD_MATERIAL").Value
                                         ConexaoBd.CnBanco.Execute(_ComandoSql)
 
@@ -290,6 +293,7 @@ Partial Public Class frm_Importar_Lancamentos
                                                       " WHERE NR_QUANTIDADE_SALDO <= 0" &
                                                       " AND CD_USUARIO = " & Codigo_Usuario &
                                                       " AND CD_LANCAMENTO = " & rs_y.Fields("CD_ORCAMENTO").Value &
+                                                      " AND CD_ITEM_CADASTRO = " & rs_y.Fields("CD_ITEM").Value &
                                                       " AND CD_MATERIAL = " & rs_y.Fields("CD_MATERIAL").Value
                                         ConexaoBd.CnBanco.Execute(_ComandoSql)
 
@@ -305,6 +309,7 @@ Partial Public Class frm_Importar_Lancamentos
                     End If
 
                     rs_x.Close()
+                    If rs_y.State = 1 Then rs_y.Close()
 
                     rs_x = Nothing
 
@@ -398,6 +403,7 @@ Partial Public Class frm_Importar_Lancamentos
                         .Close()
                     End With
 
+                    If rs_y.State = 1 Then rs_y.Close()
                     rs = Nothing
 
                 Case "NOTAS DE COMPRA"
@@ -474,6 +480,7 @@ Partial Public Class frm_Importar_Lancamentos
                         .Close()
                     End With
 
+                    If rs_x.State = 1 Then rs_x.Close()
                     rs = Nothing
 
                 ' Other types, such as COTAÇÃO, get no quantity recalculation, but the quantity
