@@ -168,7 +168,7 @@ Partial Public Class frm_Importar_Lancamentos
              .ValorMercadorias = notaFiscal.ValorMateriais,
              .DataCadastro = Date.Now,
              .DataAtualizacao = Date.Now,
-             .NumeroChaveNfe = outrasNotas.NumeroChaveNfe
+             .NumeroChaveNfe = outrasNotas?.NumeroChaveNfe
              }
 
             ' This header item number becomes the origin passed to the item rows inserted below.
@@ -188,7 +188,7 @@ Partial Public Class frm_Importar_Lancamentos
             ' number is read after it.
             Dim declaracoesItens = _buscarOutrasNotasServico.BuscarOutrasNotasItensExportacao(lbl_Codigo.Text)
 
-            _buscarOutrasNotasServico.InserirItensExportacaoOutrasNotas(codigoLancamento, outrasNotas.NumeroChaveNfe)
+            _buscarOutrasNotasServico.InserirItensExportacaoOutrasNotas(codigoLancamento, outrasNotas?.NumeroChaveNfe)
 
             If Not declaracoesItens Is Nothing Then
 
@@ -375,7 +375,7 @@ Partial Public Class frm_Importar_Lancamentos
                 ' total 90, spread discount 10, 10 units overall and 5 to bill give (90 + 10) / 10
                 ' × 5 = 50.
                 servico.ValorTotal = (((v.ValorTotal + v.ValorDescontoRateado) / qtdeTotal) * qtdeFaturar)
-                servico.ValorFrete = (v.ValorFrete / qtdeFaturar) * qtdeFaturar
+                servico.ValorFrete = (v.ValorFrete / qtdeTotal) * qtdeFaturar
                 servico.ValorOutras = (v.ValorOutras / qtdeTotal) * qtdeFaturar
                 servico.Quantidade = (v.Quantidade / qtdeTotal) * qtdeFaturar
                 servico.QuantidadeFaturar = (v.QuantidadeFaturar / qtdeTotal) * qtdeFaturar
