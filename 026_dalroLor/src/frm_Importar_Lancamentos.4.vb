@@ -109,6 +109,9 @@ Partial Public Class frm_Importar_Lancamentos
             st_Pesquisa.Text = "Pronto."
 
         Catch ex As Exception
+            '### Finaliza Barra de Progresso.
+            Call Loading_Fim(False)
+
             ' Discards any pending edit on the recordset before the error is reported.
             Me.TbImportar_Faturamento.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
