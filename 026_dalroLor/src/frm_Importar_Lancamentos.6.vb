@@ -305,6 +305,10 @@ Partial Public Class frm_Importar_Lancamentos
                             Aliquota_CSLL = "0,00"
                         End If
 
+                        If .State = 1 Then
+                            .Close()
+                        End If
+
                     End With
 
             End Select
@@ -342,6 +346,7 @@ Partial Public Class frm_Importar_Lancamentos
                     If Not IsDBNull(.Fields("CD_LANCAMENTO").Value) Then
                         Do While Not .EOF
                             If Verifica_OP_Pendente_Pedidos(Me, .Fields("CD_LANCAMENTO").Value) Then
+                                .Close()
                                 Return True
                             End If
                             .MoveNext()
@@ -371,6 +376,7 @@ Partial Public Class frm_Importar_Lancamentos
     Private Sub Gera_Solicitacao_Compra_Remanecente(lista As List(Of Solicitacao_Compra))
 
         Dim gerado As Boolean = False
+        Dim transacao As Boolean = False
 
         Try
 
@@ -396,6 +402,9 @@ Partial Public Class frm_Importar_Lancamentos
 
             st_Pesquisa.Text = "Aguarde... Gerando Dados Ordem de Compra."
             Application.DoEvents()
+
+            CnBanco.BeginTrans()
+            transacao = True
 
             For Each Solicitacao_Compra As Solicitacao_Compra In lista
 
@@ -461,9 +470,15 @@ Partial Public Class frm_Importar_Lancamentos
 
             Next
 
+            CnBanco.CommitTrans()
+            transacao = False
+
             MsgBox("SOLICITAÇÃO DE COMPRA NR.: " & Cd_Solicitacao & " GERADA COM SUCESSO!", MsgBoxStyle.Information, My.Application.Info.Title)
 
         Catch ex As Exception
+            If transacao Then
+                CnBanco.RollbackTrans()
+            End If
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
         End Try
 
