@@ -14,10 +14,10 @@ Public Class frm_Importar_Mivorio_Tributario
     ''' the text boxes on this form.
     ''' </summary>
     Private Sub Integrar_Plano_Contas()
+        Dim c_Cidades As New ADODB.Recordset
+        Dim X_Planoctb As New ADODB.Recordset
         Try
             Dim sql As String = String.Empty
-            Dim c_Cidades As New ADODB.Recordset
-            Dim X_Planoctb As New ADODB.Recordset
             Dim Pesq As String
 
             c_Cidades.ActiveConnection = ConexaoBd.CnBanco_Mivorio_Tributario
@@ -37,11 +37,15 @@ Public Class frm_Importar_Mivorio_Tributario
                 ' InputBox returns an empty string on Cancel, which is not numeric, so Cancel also
                 ' leaves here. No rows are written and no completion node is added to the tree.
                 If Not IsNumeric(Pesq) Then Exit Sub
-                sql = "SELECT * FROM tab_cida ORDER BY cd_cidade" & Pesq
+                ' The typed code is the first city read; the rows follow in code order.
+                Dim Cmd_Cidades As New ADODB.Command
+                Cmd_Cidades.ActiveConnection = ConexaoBd.CnBanco_Mivorio_Tributario
+                Cmd_Cidades.CommandText = "SELECT * FROM tab_cida WHERE cd_cidade >= ? ORDER BY cd_cidade"
+                Cmd_Cidades.Parameters.Append(Cmd_Cidades.CreateParameter("cd_cidade", ADODB.DataTypeEnum.adVarChar, ADODB.ParameterDirectionEnum.adParamInput, 255, Pesq))
                 ' 2 and 1 are adOpenDynamic and adLockReadOnly. With the client cursor location
                 ' set above, RecordCount is known before the loop, and the progress bar relies on
                 ' that.
-                .Open(sql, , 2, 1)
+                .Open(Cmd_Cidades, , 2, 1)
                 sql = String.Empty
                 ' With no source rows the bar is neither reset nor shown, and the loop below does
                 ' nothing.
@@ -89,6 +93,17 @@ Public Class frm_Importar_Mivorio_Tributario
             TreeView.Nodes.Add("")
         Catch ex As Exception
             Trata_Erros(ex.Message & " - Metodo: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name)
+        Finally
+            If c_Cidades.State = ADODB.ObjectStateEnum.adStateOpen Then c_Cidades.Close()
+            If X_Planoctb.State = ADODB.ObjectStateEnum.adStateOpen Then
+                ' A row left half-added by an error is dropped first; with none, the cancel fails
+                ' and is ignored.
+                Try
+                    X_Planoctb.CancelUpdate()
+                Catch
+                End Try
+                X_Planoctb.Close()
+            End If
         End Try
     End Sub
 
@@ -156,6 +171,8 @@ Public Class frm_Importar_Mivorio_Tributario
             Dim tnoFilho As TreeNode = TreeView.Nodes.Add("CONCLUIDO HISTÓRICOS DE CONTABILIDADE")
             Dim tnoFilho2 As TreeNode = TreeView.Nodes.Add("")
 
+            If SQL_Historico_Cntb.State = ADODB.ObjectStateEnum.adStateOpen Then SQL_Historico_Cntb.Close()
+            If X_Historico_Cntb.State = ADODB.ObjectStateEnum.adStateOpen Then X_Historico_Cntb.Close()
             SQL_Historico_Cntb = Nothing
             X_Historico_Cntb = Nothing
             Ds_Historico = String.Empty
@@ -261,6 +278,9 @@ Public Class frm_Importar_Mivorio_Tributario
             Application.DoEvents()
             TreeView.Nodes.Add("CONCLUIDO PESSOAS DO MIVORIO")
             TreeView.Nodes.Add("")
+
+            If SQL_Pessoas.State = ADODB.ObjectStateEnum.adStateOpen Then SQL_Pessoas.Close()
+            If X_Pessoas.State = ADODB.ObjectStateEnum.adStateOpen Then X_Pessoas.Close()
         Catch ex As Exception
             Trata_Erros(ex.Message & " - Metodo: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name)
         End Try
@@ -294,6 +314,7 @@ Public Class frm_Importar_Mivorio_Tributario
                 Else
                     Busca_Cidade_Mivorio_Empresarial = 1
                 End If
+                .Close()
             End With
 
         Catch ex As Exception
@@ -375,8 +396,9 @@ Public Class frm_Importar_Mivorio_Tributario
                     e.Cancel = True
                     Return
                 End If
-                If Not IsDate(txt_DtFinal.Text) Then
-                    txt_DtFinal.Text = txt_DtFinal.Text
+                ' When the initial date is not yet a valid date, it is filled with the final date.
+                If Not IsDate(txt_DtInicial.Text) Then
+                    txt_DtInicial.Text = txt_DtFinal.Text
                     Return
                 End If
             Else
