@@ -125,10 +125,12 @@ Partial Public Class frm_Importar_NFCe
                     SQL = "SELECT DS_MENSAGEM " &
                       "FROM DBO.TBL_MENSAGENS " &
                       "WHERE CD_MENSAGEM = " & txt_OBSSped.Text
+                    Try
                     Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Name, 0, RsTabela, SQL)
                     SQL = String.Empty
 
                     If .RecordCount = 0 Then
+                        lbl_OBSSped.Text = ""
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_OBSSped, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
                         ' Only this field cancels validation and keeps focus on an unknown code;
                         ' the nature and tax grid fields only show the error icon.
@@ -137,7 +139,9 @@ Partial Public Class frm_Importar_NFCe
                         lbl_OBSSped.Text = RsTabela.Fields("DS_MENSAGEM").Value
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_OBSSped, "", ErrorIconAlignment.MiddleLeft)
                     End If
-                    .Close()
+                    Finally
+                        If .State <> ObjectStateEnum.adStateClosed Then .Close()
+                    End Try
                     RsTabela = Nothing
                 End With
             Else
