@@ -42,7 +42,7 @@ Partial Public Class frm_Importar_NFCom
 
             Dim codigoEntidadeFornecedor As Integer? = nota.CodigoFornecedor
 
-            Gravar_Fornecedor(codigoEntidadeFornecedor, nota.Xml.Emitente)
+            If Not Gravar_Fornecedor(codigoEntidadeFornecedor, nota.Xml.Emitente) Then Exit Sub
 
             Dim qtdItensCadastrados As Integer = 0
             Loading_Inicia(False)
@@ -80,6 +80,10 @@ Partial Public Class frm_Importar_NFCom
                     If MsgBox("Já Existe um Produto com o Nome: " & itemNfe.DescricaoItem & vbCrLf & vbCrLf & "Confirma Novo Cadastro?", vbQuestion + vbYesNo + vbDefaultButton2, My.Application.Info.Title) = vbNo Then
                         InserirItem = False
                     End If
+                End If
+
+                If IsNumeric(itemNfe.CodigoItemSistema) AndAlso Not IsNumeric(codigoItemSistema) Then
+                    codigoItemSistema = itemNfe.CodigoItemSistema
                 End If
 
                 If InserirItem Then
@@ -190,6 +194,7 @@ Partial Public Class frm_Importar_NFCom
                 Dim rs As New ADODB.Recordset
                 Dim str_sql As String = ""
 
+                Try
                 With rs
 
                     .ActiveConnection = ConexaoBd.CnBanco
@@ -235,9 +240,16 @@ Partial Public Class frm_Importar_NFCom
                         Gera_Conta_CTB_Fornecedor(cnpj, nome, False, idFornecedor, Codigo_Empresa, "", False)
                     End If
 
+                    .Close()
                     rs = Nothing
 
                 End With
+                Finally
+                    If rs IsNot Nothing AndAlso rs.State = 1 Then
+                        rs.CancelUpdate()
+                        rs.Close()
+                    End If
+                End Try
             End If
             codigoFornecedor = If(Integer.TryParse(idFornecedor, codigoFornecedorConvertido), codigoFornecedorConvertido, CType(Nothing, Integer?))
 
