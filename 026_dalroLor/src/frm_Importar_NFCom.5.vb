@@ -156,6 +156,7 @@ Partial Public Class frm_Importar_NFCom
 
     End Function
     Public Function GeraCaixa(codigoLancamento As Integer, codigoFormaPagamento As Integer) As Boolean
+        Dim rsGeraCaixa As ADODB.Recordset = Nothing
         Try
             ' Makes cash generation repeatable. Any existing daily entry linked to this purchase
             ' entry means the work is done, so no further entries are added.
@@ -165,7 +166,7 @@ Partial Public Class frm_Importar_NFCom
             ' one cash entry; otherwise there is one entry per item.
             Dim itensSemContaEntrada As Boolean = (Funcoes.Busca_Count("TBL_COMPRAS_NOTAFISCAL_ENTRADA_ITENS", String.Format("CD_ENTRADA = {0} AND CD_CONTA_CONTABIL IS NOT NULL", codigoLancamento)) = 0)
 
-            Dim rsGeraCaixa = Me.ObterConfiguracaoCaixa(codigoLancamento)
+            rsGeraCaixa = Me.ObterConfiguracaoCaixa(codigoLancamento)
             If rsGeraCaixa Is Nothing OrElse rsGeraCaixa.RecordCount = 0 Then
                 Return False
             End If
@@ -214,6 +215,10 @@ Partial Public Class frm_Importar_NFCom
         Catch ex As Exception
             Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
             Return False
+        Finally
+            If rsGeraCaixa IsNot Nothing AndAlso (rsGeraCaixa.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then
+                CType(rsGeraCaixa, ADODB._Recordset).Close()
+            End If
         End Try
     End Function
 
