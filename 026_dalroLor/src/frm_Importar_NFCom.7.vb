@@ -20,7 +20,7 @@ Partial Public Class frm_Importar_NFCom
 
         Dim numeroValorConvertido = If(itemModel.NumeroFatorConversao > 0, (itemModel.XmlItem.ValorUnitario / itemModel.NumeroFatorConversao), 0)
 
-        Dim percentualDesconto As Decimal = ((itemModel.XmlItem.ValorDesconto / itemModel.XmlItem.ValorTotal) * 100)
+        Dim percentualDesconto As Decimal = If(itemModel.XmlItem.ValorTotal <> 0, ((itemModel.XmlItem.ValorDesconto / itemModel.XmlItem.ValorTotal) * 100), 0)
 
         Dim codigoContaContabil As String = Nothing
 
@@ -41,7 +41,7 @@ Partial Public Class frm_Importar_NFCom
             If String.IsNullOrEmpty(txt_Conta_Contabil.Text) Then
                 codigoContaContabil = "NULL"
             Else
-                codigoContaContabil = txt_Conta_Contabil.Text
+                codigoContaContabil = CodigoSql(txt_Conta_Contabil.Text)
             End If
 
         End If
@@ -153,8 +153,8 @@ Partial Public Class frm_Importar_NFCom
         sql.AppendLine("    VL_FUST, VL_FUNTTEL ")
         sql.AppendLine(") VALUES ( ")
         sql.AppendLine(String.Format("    {0}, {1}, 2, ", cdFilialXml, cdEmpresaXml))
-        sql.AppendLine(String.Format("    {0}, {1}, {2}, ", nfcomModel.CodigoFornecedor, txt_Carteira.Text, txt_FrPagto.Text))
-        sql.AppendLine(String.Format("    {0}, {1}, {2}, ", txt_TipoDoc.Text, txt_SerieNF.Text, FormatStandardDateTime(horaEntrada)))
+        sql.AppendLine(String.Format("    {0}, {1}, {2}, ", nfcomModel.CodigoFornecedor, CodigoSql(txt_Carteira.Text), CodigoSql(txt_FrPagto.Text)))
+        sql.AppendLine(String.Format("    {0}, {1}, {2}, ", CodigoSql(txt_TipoDoc.Text), CodigoSql(txt_SerieNF.Text), FormatStandardDateTime(horaEntrada)))
         sql.AppendLine(String.Format("    {0}, {1}, 62, ", codigoObservacoes, codigoOrdemCompra))
         sql.AppendLine(String.Format("    {0}, {1}, {2}, {3}, ", Codigo_Usuario, Codigo_Usuario, FormatStandardDateTime(nfcomModel.Xml.DataEmissao), FormatStandardDateTime(nfcomModel.Xml.DataEmissao)))
         sql.AppendLine(String.Format("    GETDATE(), GETDATE(), GETDATE(), {0}, ", FormatStandardDateTime(nfcomModel.Xml.DataEmissao)))
@@ -171,6 +171,11 @@ Partial Public Class frm_Importar_NFCom
 
     Private Shared Function TextoSql(valor As Object) As String
         Return Convert.ToString(valor).Replace("'", "''")
+    End Function
+
+    Private Shared Function CodigoSql(texto As String) As String
+        Dim valor As Long
+        Return If(Long.TryParse(texto, valor), CStr(valor), "NULL")
     End Function
 
 End Class
