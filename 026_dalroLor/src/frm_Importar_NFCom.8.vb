@@ -18,7 +18,7 @@ Partial Public Class frm_Importar_NFCom
         Dim codigoUnidadeConversao As String = If(IsNumeric(itemModel.CodigoUnidadeConversao), itemModel.CodigoUnidadeConversao, "NULL")
         Dim quantidadeConvertida As Decimal = (itemModel.XmlItem.QuantidadeFaturada * itemModel.NumeroFatorConversao)
         Dim valorUnitarioConvertido As Decimal = If(itemModel.NumeroFatorConversao > 0, itemModel.XmlItem.ValorUnitario / itemModel.NumeroFatorConversao, 0)
-        Dim percentualDesconto As Decimal = ((itemModel.XmlItem.ValorDesconto / itemModel.XmlItem.ValorTotal) * 100)
+        Dim percentualDesconto As Decimal = If(itemModel.XmlItem.ValorTotal <> 0, ((itemModel.XmlItem.ValorDesconto / itemModel.XmlItem.ValorTotal) * 100), 0)
 
         Dim querySql As New StringBuilder()
         querySql.AppendLine("INSERT INTO TBL_NOTAS_EMITIDAS_ITENS ( ")
@@ -102,7 +102,7 @@ Partial Public Class frm_Importar_NFCom
         querySql.AppendLine($"   {codigoProduto}, {Variaveis.Codigo_Usuario}, {Variaveis.Codigo_Usuario}, ")
         querySql.AppendLine($"   {codigoCMEDUF}, {codigoCMEFUF}, {codigoGradeTributaria}, ")
         querySql.AppendLine($"   {codigoUnidade}, '{Replace(Mid(Mivorio.Empresarial.Servico.Helpers.removeCaracteresEspeciais(itemModel.DescricaoItem), 1, 200), "'", "")}', '{Replace(Mid(Mivorio.Empresarial.Servico.Helpers.removeCaracteresEspeciais(itemModel.DescricaoItem), 1, 200), "'", "")}', ")
-        querySql.AppendLine($"   {txt_SubGrupo.Text}, '{txt_Tipo_Item.Text}', 90, ")
+        querySql.AppendLine($"   '{Replace(txt_SubGrupo.Text, "'", "''")}', '{Replace(txt_Tipo_Item.Text, "'", "''")}', 90, ")
         querySql.AppendLine($"   GETDATE(), 'T', {itemModel.XmlItem.Impostos.AliquotaReducaoICMS.FormatarValorBanco()}, {itemModel.XmlItem.Impostos.AliquotaICMS.FormatarValorBanco()} ")
         querySql.AppendLine(")")
 
