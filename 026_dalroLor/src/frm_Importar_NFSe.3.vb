@@ -378,14 +378,14 @@ Partial Public Class frm_Importar_NFSe
 
     Private Sub txtContaGerencial_Validating(sender As Object, e As CancelEventArgs) Handles txtContaGerencial.Validating
         ' IsNumeric accepts text such as "1.5", but Long.TryParse with NumberStyles.Integer
-        ' rejects it. Such text skips the query, and the check below relies on the label's current
-        ' text.
+        ' rejects it. Such text skips the query, and the label cleared below makes it not found.
         If IsNumeric(txtContaGerencial.Text) Then
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Conta Gerencial."
             ' DoEvents lets the status text paint before the blocking query runs.
             Application.DoEvents()
 
             Dim codigoContaGerencial As Long
+            lblContaGerencial.Text = String.Empty
 
             If Long.TryParse(txtContaGerencial.Text, NumberStyles.Integer, CultureInfo.InvariantCulture, codigoContaGerencial) Then
                 Dim Str_ContaGerencial = New StringBuilder
@@ -412,6 +412,7 @@ Partial Public Class frm_Importar_NFSe
                         lblCentroCusto.Text = CStr(Rst_ContaGerencial.Fields("DS_CENTRO_CUSTO").Value)
                     End If
                 End If
+                Rst_ContaGerencial.Close()
             End If
 
             ' An empty description label is taken as "not found". The label is filled only by the
