@@ -170,6 +170,8 @@ Partial Public Class frm_Importar_NFSe
 
     Public Function GeraCaixa(ByVal codigoLancamento As Integer, ByVal dadosImportacao As DadosImportacaoNfse) As Boolean
 
+        Dim rstConfigCaixa As ADODB.Recordset = Nothing
+
         Try
 
             Dim configCompras = RepositorioBaseEmpresarial.ObterInstancia.
@@ -184,7 +186,7 @@ Partial Public Class frm_Importar_NFSe
             ' own account and history.
             Dim possuiMultiplasLinhasFinanceiro = Funcoes.Busca_Count("TBL_NOTAS_FATURAMENTO_ITENS", $"CD_LANCAMENTO = {codigoLancamento} AND CD_CONTA_CTB IS NOT NULL") = 0
 
-            Dim rstConfigCaixa = ObterConfiguracaoCaixa(codigoLancamento)
+            rstConfigCaixa = ObterConfiguracaoCaixa(codigoLancamento)
 
             ' Without cash configuration, or without a current account, the function returns False
             ' without raising an error message.
@@ -220,6 +222,12 @@ Partial Public Class frm_Importar_NFSe
             TratarErro(ex, System.Reflection.MethodBase.GetCurrentMethod().Name)
 
             Return False
+
+        Finally
+
+            If rstConfigCaixa IsNot Nothing AndAlso rstConfigCaixa.State = ObjectStateEnum.adStateOpen Then
+                rstConfigCaixa.Close()
+            End If
 
         End Try
 
@@ -352,6 +360,12 @@ Partial Public Class frm_Importar_NFSe
         Catch ex As Exception
 
             Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+
+        Finally
+
+            If Recordset IsNot Nothing AndAlso Recordset.State = ObjectStateEnum.adStateOpen Then
+                Recordset.Close()
+            End If
 
         End Try
 
@@ -492,6 +506,8 @@ Partial Public Class frm_Importar_NFSe
 
         If rstItens Is Nothing OrElse rstItens.RecordCount = 0 Then Exit Sub
 
+        Try
+
         Do While Not rstItens.EOF
 
             ' Item history and account fall back to the configured defaults when the item leaves
@@ -537,7 +553,9 @@ Partial Public Class frm_Importar_NFSe
 
         Loop
 
-        rstItens.Close()
+        Finally
+            rstItens.Close()
+        End Try
 
     End Sub
 
