@@ -97,9 +97,9 @@ Partial Public Class frm_Importar_CTe
                         .ActiveConnection = ConexaoBd.CnBanco
                         .CursorLocation = CursorLocationEnum.adUseClient
 
-                        ' The six sums are added inside ISNULL. If any sum is NULL, including when
-                        ' there are no rows, the whole total becomes 0.
-                        Wsql = "SELECT ISNULL(SUM(VL_INSS) + SUM(VL_ISSQN) + SUM(VL_IRRF) + SUM(VL_PIS) + SUM(VL_COFINS) + SUM(VL_CSLL),0) AS VL_RETIDO FROM DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA_RETIDO" &
+                        ' A NULL retention column counts as 0, and an entry with no retention rows
+                        ' gives a total of 0.
+                        Wsql = "SELECT ISNULL(SUM(ISNULL(VL_INSS,0) + ISNULL(VL_ISSQN,0) + ISNULL(VL_IRRF,0) + ISNULL(VL_PIS,0) + ISNULL(VL_COFINS,0) + ISNULL(VL_CSLL,0)),0) AS VL_RETIDO FROM DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA_RETIDO" &
                                " WHERE (CD_ENTRADA = " & Cod_Entrada & ")"
 
                         Procedures.Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Name, 0, Wrs_Cons_Retidos, Wsql)

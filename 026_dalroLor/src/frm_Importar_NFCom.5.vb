@@ -419,7 +419,7 @@ Partial Public Class frm_Importar_NFCom
         If descontarRetido Then
             ' Sum of the six withheld taxes recorded for the entry; ISNULL gives 0 when there are
             ' no rows.
-            Return Funcoes.retornarValorConsulta(Of Decimal)($"SELECT ISNULL(SUM(VL_INSS) + SUM(VL_ISSQN) + SUM(VL_IRRF) + SUM(VL_PIS) + SUM(VL_COFINS) + SUM(VL_CSLL),0) FROM DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA_RETIDO WHERE CD_ENTRADA = {codigoLancamento}", 0D, False)
+            Return Funcoes.retornarValorConsulta(Of Decimal)($"SELECT ISNULL(SUM(ISNULL(VL_INSS,0) + ISNULL(VL_ISSQN,0) + ISNULL(VL_IRRF,0) + ISNULL(VL_PIS,0) + ISNULL(VL_COFINS,0) + ISNULL(VL_CSLL,0)),0) FROM DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA_RETIDO WHERE CD_ENTRADA = {codigoLancamento}", 0D, False)
         End If
 
         Return 0

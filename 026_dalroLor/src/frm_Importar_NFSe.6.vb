@@ -199,9 +199,9 @@ Partial Public Class frm_Importar_NFSe
         ' Retention is deducted only when both the purchase setting and the payment form's own
         ' flag are on. A missing configuration or an unknown payment form gives 0.
         If configCompras IsNot Nothing AndAlso configCompras.DescontarRetidoConformeConfiguracaoFormaPagamento AndAlso descontaRetencao Then
-            ' If any of the six sums is NULL, the whole addition is NULL and ISNULL turns the
-            ' total into 0.
-            Dim selectRetencoesSql As String = $"SELECT ISNULL(SUM(VL_INSS) + SUM(VL_ISSQN) + SUM(VL_IRRF) + SUM(VL_PIS) + SUM(VL_COFINS) + SUM(VL_CSLL),0) FROM DBO.TBL_NOTAS_FATURAMENTO_RETIDO WHERE CD_LANCAMENTO = {codigoLancamento}"
+            ' A NULL retention column counts as 0, and a launch with no retention rows gives a
+            ' total of 0.
+            Dim selectRetencoesSql As String = $"SELECT ISNULL(SUM(ISNULL(VL_INSS,0) + ISNULL(VL_ISSQN,0) + ISNULL(VL_IRRF,0) + ISNULL(VL_PIS,0) + ISNULL(VL_COFINS,0) + ISNULL(VL_CSLL,0)),0) FROM DBO.TBL_NOTAS_FATURAMENTO_RETIDO WHERE CD_LANCAMENTO = {codigoLancamento}"
             valorRetencao = retornarValorConsulta(Of Double)(selectRetencoesSql, 0, False)
         Else
             valorRetencao = 0
@@ -310,7 +310,7 @@ Partial Public Class frm_Importar_NFSe
 
     Private Sub AtualizarDadosClienteGrid(cnpjRegistrado As String)
         Try
-            Dim rs As Recordset = ObterEntidadePorCnpj(cnpjRegistrado)
+            Dim rs As Recordset = ObterEntidadePorCnpj(LimparCnpj(cnpjRegistrado))
             ' With no entity for this number, the invoice list and grid stay unchanged.
             If rs.RecordCount = 0 Then
                 rs.Close()

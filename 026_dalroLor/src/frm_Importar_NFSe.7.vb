@@ -84,7 +84,7 @@ Partial Public Class frm_Importar_NFSe
                     Continue For
                 End If
 
-                Dim rs = ObterEntidadePorCnpj(cpfCnpjInvalido)
+                Dim rs = ObterEntidadePorCnpj(LimparCnpj(cpfCnpjInvalido))
 
                 If rs.RecordCount > 0 Then
                     ' The match is written into the list item as well as the cells, so the

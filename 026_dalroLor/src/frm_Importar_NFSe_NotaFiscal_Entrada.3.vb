@@ -244,7 +244,7 @@ Partial Public Class frm_Importar_NFSe_NotaFiscal_Entrada
         ' allow it. A Nothing configuration always yields 0.
         If (configCompras IsNot Nothing AndAlso configCompras.DescontarRetidoConformeConfiguracaoFormaPagamento AndAlso descontoRetido) Then
             ' ISNULL makes the result 0 when the note has no retention rows.
-            Return RetornarValorConsulta(Of Double)(String.Format("SELECT ISNULL(SUM(VL_INSS) + SUM(VL_ISSQN) + SUM(VL_IRRF) + SUM(VL_PIS) + SUM(VL_COFINS) + SUM(VL_CSLL),0) " +
+            Return RetornarValorConsulta(Of Double)(String.Format("SELECT ISNULL(SUM(ISNULL(VL_INSS,0) + ISNULL(VL_ISSQN,0) + ISNULL(VL_IRRF,0) + ISNULL(VL_PIS,0) + ISNULL(VL_COFINS,0) + ISNULL(VL_CSLL,0)),0) " +
                                                                   "FROM DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA_RETIDO WHERE CD_ENTRADA = {0}", codigoLancamento), 0, False)
         Else
             Return 0

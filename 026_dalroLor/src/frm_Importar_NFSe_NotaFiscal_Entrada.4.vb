@@ -31,7 +31,7 @@ Partial Public Class frm_Importar_NFSe_NotaFiscal_Entrada
 
     Private Sub AtualizarDadosFornecedorGrid(cnpjRegistrado As String)
         Try
-            Dim fornecedor = ObterFornecedorPorCnpj(cnpjRegistrado)
+            Dim fornecedor = ObterFornecedorPorCnpj(LimparCnpj(cnpjRegistrado))
 
             ' When no supplier is found, the grid is left unchanged. The recordset is closed on
             ' both paths.
@@ -145,7 +145,7 @@ Partial Public Class frm_Importar_NFSe_NotaFiscal_Entrada
                     Else
                         ' This queries the database once per row without a supplier, so refresh
                         ' time grows with the number of such rows.
-                        Dim fornecedor = ObterFornecedorPorCnpj(cnpjOriginal)
+                        Dim fornecedor = ObterFornecedorPorCnpj(LimparCnpj(cnpjOriginal))
                         If fornecedor.RecordCount > 0 Then
                             ' The match is written back to the list item, so on the next refresh
                             ' this note takes the final Else branch and gets the duplicate check.

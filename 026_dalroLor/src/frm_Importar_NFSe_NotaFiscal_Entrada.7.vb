@@ -77,7 +77,7 @@ Partial Public Class frm_Importar_NFSe_NotaFiscal_Entrada
                     .Id = registro.Id, .IdNaGrid = registro.IdNaGrid, .Codigo = registro.Codigo, .ChaveNfse = registro.ChaveNfse,
                     .BoolCnpj = registro.BoolCnpj, .NomeFornecedor = registro.NomeCliente,
                     .DadosCadastrarFornecedor = New Entrada.DadosCadastrarParte With {.Cnpj = registro.CnpjTomador}}
-                Dim fornecedor As Recordset = ObterFornecedorPorCnpj(registro.CnpjTomador)
+                Dim fornecedor As Recordset = ObterFornecedorPorCnpj(LimparCnpj(registro.CnpjTomador))
                 If Not fornecedor.EOF Then
                     nota.CodigoFornecedor = CInt(fornecedor.Fields("CD_ENTIDADE").Value)
                     nota.NomeFornecedor = Convert.ToString(fornecedor.Fields("DS_ENTIDADE").Value)

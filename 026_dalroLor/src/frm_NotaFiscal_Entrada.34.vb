@@ -210,7 +210,7 @@ Partial Public Class frm_NotaFiscal_Entrada
                     Application.DoEvents()
 
                     Executar_Consulta("UPDATE DBO.TBL_FINANCEIRO_CONTA_CORRENTE_LANCAMENTOS_DIARIOS SET VL_SAIDA = VL_SAIDA - " &
-                                      "(SELECT ISNULL(SUM(VL_INSS) + SUM(VL_ISSQN) + SUM(VL_IRRF) + SUM(VL_PIS) + SUM(VL_COFINS) + SUM(VL_CSLL), 0) " &
+                                      "(SELECT ISNULL(SUM(ISNULL(VL_INSS,0) + ISNULL(VL_ISSQN,0) + ISNULL(VL_IRRF,0) + ISNULL(VL_PIS,0) + ISNULL(VL_COFINS,0) + ISNULL(VL_CSLL,0)), 0) " &
                                       "FROM DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA_RETIDO WHERE CD_ENTRADA = ?) WHERE CD_LANCAMENTO = ?",
                                       Codigo_Entrada, Cd_Caixa)
                 End If

@@ -95,7 +95,7 @@ Partial Public Class frm_NotaFiscal_Entrada
 
                     ' ISNULL gives 0 when the note has no retained rows.
                     vl_Tabela =
-                        "SELECT ISNULL(SUM(VL_INSS) + SUM(VL_ISSQN) + SUM(VL_IRRF) + SUM(VL_PIS) + SUM(VL_COFINS) + SUM(VL_CSLL),0) AS VL_RETIDO " &
+                        "SELECT ISNULL(SUM(ISNULL(VL_INSS,0) + ISNULL(VL_ISSQN,0) + ISNULL(VL_IRRF,0) + ISNULL(VL_PIS,0) + ISNULL(VL_COFINS,0) + ISNULL(VL_CSLL,0)),0) AS VL_RETIDO " &
                         "FROM DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA_RETIDO " &
                         "WHERE (CD_ENTRADA = " & CLng(lbl_Cod.Text) & ")"
 

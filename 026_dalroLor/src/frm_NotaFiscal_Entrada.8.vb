@@ -153,7 +153,7 @@ Partial Public Class frm_NotaFiscal_Entrada
                         .CursorLocation = CursorLocationEnum.adUseClient
                     End With
 
-                    Sql = "SELECT ISNULL(SUM(VL_INSS) + SUM(VL_ISSQN) + SUM(VL_IRRF) + SUM(VL_PIS) + SUM(VL_COFINS) + SUM(VL_CSLL),0) AS VL_RETIDO FROM DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA_RETIDO " &
+                    Sql = "SELECT ISNULL(SUM(ISNULL(VL_INSS,0) + ISNULL(VL_ISSQN,0) + ISNULL(VL_IRRF,0) + ISNULL(VL_PIS,0) + ISNULL(VL_COFINS,0) + ISNULL(VL_CSLL,0)),0) AS VL_RETIDO FROM DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA_RETIDO " &
                              "WHERE (CD_ENTRADA = " & codigoLancamento & ")"
                     Procedures.Abrir_RecordSet(MethodBase.GetCurrentMethod().Name, Me.Name, 0, rs_VL_Retido, Sql)
                     Sql = String.Empty
