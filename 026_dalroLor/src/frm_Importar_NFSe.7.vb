@@ -318,8 +318,12 @@ Partial Public Class frm_Importar_NFSe
         Dim consulta = "SELECT DS_CIDADE FROM TBL_ENDERECO_CIDADES WHERE CD_CIDADE = {0}"
         ValidarCampoGenerico(txtCidade, lblCidade, e, consulta, "Cidade", True)
 
-        If Not e.Cancel Then
+        If Not String.IsNullOrEmpty(lblCidade.Text) Then
+            Dim codigoCidade As String = txtCidade.Text
+            Dim descricaoCidade As String = lblCidade.Text
             CarregarDadosPadrao()
+            txtCidade.Text = codigoCidade
+            lblCidade.Text = descricaoCidade
         End If
     End Sub
     Private Sub GerarImpostosRetidosAutomaticamente(codigosNotasImportadas As Object)
