@@ -52,17 +52,17 @@ Partial Public Class frm_Importar_NFSe
             Return False
         End If
 
-        If Me._contaGerencialObrigatorio Then
+        If Me._contaGerencialObrigatorio AndAlso Not IsNumeric(Me.txtContaGerencial.Text) Then
             Me.lblContaGerencial.Text = ""
             Procedures.Provider_Erro(frm_Principal.ErrorProvider, Me.txtContaGerencial, "O campo Conta Gerencial é obrigatório.", ErrorIconAlignment.MiddleLeft)
-        Else
+        ElseIf Not Me._contaGerencialObrigatorio Then
             Procedures.Provider_Erro(frm_Principal.ErrorProvider, Me.txtContaGerencial, "", ErrorIconAlignment.MiddleLeft)
         End If
 
-        If Me._centroCustoObrigatorio Then
+        If Me._centroCustoObrigatorio AndAlso Not IsNumeric(Me.txtCentroCusto.Text) Then
             Me.lblCentroCusto.Text = ""
             Procedures.Provider_Erro(frm_Principal.ErrorProvider, Me.txtCentroCusto, "O campo Centro de Custo é obrigatório.", ErrorIconAlignment.MiddleLeft)
-        Else
+        ElseIf Not Me._centroCustoObrigatorio Then
             Procedures.Provider_Erro(frm_Principal.ErrorProvider, Me.txtCentroCusto, "", ErrorIconAlignment.MiddleLeft)
         End If
 
