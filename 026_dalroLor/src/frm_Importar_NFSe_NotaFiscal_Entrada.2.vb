@@ -464,7 +464,10 @@ Partial Public Class frm_Importar_NFSe_NotaFiscal_Entrada
 
                 'lblCentroCusto
                 If Not IsDBNull(rs.Fields("DS_CENTRO_CUSTO").Value) Then lblCentroCusto.Text = CStr(rs.Fields("DS_CENTRO_CUSTO").Value)
+            Else
+                lblContaGerencial.Text = ""
             End If
+            rs.Close()
 
             ' The error is raised only when the label is still empty after the lookup.
             If String.IsNullOrEmpty(lblContaGerencial.Text) Then
