@@ -103,7 +103,7 @@ Partial Public Class frm_Importar_NFSe_NotaFiscal_Entrada
         End If
 
         Dim query = New System.Text.StringBuilder
-        query.Append(String.Format("SELECT CD_ENTRADA FROM DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA WHERE CD_FORNECEDOR = {0} AND NR_DOCUMENTO = '{1}'{2}'", colunas("CodigoFornecedor").Value, colunas("Documento").Value, ESPECIE_DOCUMENTO_NFSE))
+        query.Append(String.Format("SELECT CD_ENTRADA FROM DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA WHERE CD_FORNECEDOR = {0} AND NR_DOCUMENTO = '{1}{2}'", colunas("CodigoFornecedor").Value, colunas("Documento").Value, ESPECIE_DOCUMENTO_NFSE))
         ' An empty series falls back to the default contract series of the current company and
         ' branch. If none is configured, only rows whose DS_SERIE is NULL or empty match.
         Dim serieNota = If(colunas("Serie").Value IsNot Nothing, colunas("Serie").Value.ToString()?.Trim(), "")
