@@ -437,8 +437,12 @@ Partial Public Class frm_Importar_NFSe_NotaFiscal_Entrada
         ValidarCampoGenerico(txtCidade, lblCidade, e, consulta, "Cidade", True)
 
         ' Default data is reloaded only after the city passes validation.
-        If Not e.Cancel Then
+        If Not String.IsNullOrEmpty(lblCidade.Text) Then
+            Dim cidadeInformada = txtCidade.Text
+            Dim descricaoCidadeInformada = lblCidade.Text
             CarregarDadosPadrao()
+            txtCidade.Text = cidadeInformada
+            lblCidade.Text = descricaoCidadeInformada
         End If
 
     End Sub
