@@ -140,17 +140,17 @@ Partial Public Class frm_Importar_NFSe_NotaFiscal_Entrada
             Return False
         End If
 
-        If _contaGerencialObrigatorio Then
+        If _contaGerencialObrigatorio AndAlso String.IsNullOrWhiteSpace(txtContaGerencial.Text) Then
             lblContaGerencial.Text = ""
             Provider_Erro(frm_Principal.ErrorProvider, txtContaGerencial, "O campo Conta Gerencial é obrigatório.", ErrorIconAlignment.MiddleLeft)
-        Else
+        ElseIf Not _contaGerencialObrigatorio Then
             Provider_Erro(frm_Principal.ErrorProvider, txtContaGerencial, "", ErrorIconAlignment.MiddleLeft)
         End If
 
-        If _centroCustoObrigatorio Then
+        If _centroCustoObrigatorio AndAlso String.IsNullOrWhiteSpace(txtCentroCusto.Text) Then
             lblCentroCusto.Text = ""
             Provider_Erro(frm_Principal.ErrorProvider, txtCentroCusto, "O campo Centro de Custo é obrigatório.", ErrorIconAlignment.MiddleLeft)
-        Else
+        ElseIf Not _centroCustoObrigatorio Then
             Provider_Erro(frm_Principal.ErrorProvider, txtCentroCusto, "", ErrorIconAlignment.MiddleLeft)
         End If
 
