@@ -61,14 +61,12 @@ Partial Public Class frm_Importar_NFe
 				Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, RsEntrada, SQL)
 				SQL = String.Empty
 
-				' Only single-total mode treats existing cash entries as already done. Per-item
-				' mode goes on and inserts again.
+				' Existing cash entries for this entry mean the work is already done, in either
+				' mode.
 				If .RecordCount > 0 Then
-					If Contabiliza_Itens_Entrada = True Then
-						.Close()
-						RsEntrada = Nothing
-						Return True
-					End If
+					.Close()
+					RsEntrada = Nothing
+					Return True
 				End If
 
 				frm_Principal.st_Status.Text = "Aguarde... Pesquisando Configuração Lançamento no Caixa."
@@ -251,9 +249,9 @@ Partial Public Class frm_Importar_NFe
 							End While
 						End If
 					End If
-					.Close()
-					RsEntrada = Nothing
 				End If
+				If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
+				RsEntrada = Nothing
 			End With
 
 			CodContaSaida = String.Empty
@@ -274,9 +272,10 @@ Partial Public Class frm_Importar_NFe
 
 	''' <summary>
 	''' Creates the payable title header and its instalments from the entry. Returns True when they
-	''' are created or already exist, and False on a non-numeric code or an error.
+	''' are created or already exist, and False on a non-numeric code, a missing header or an error.
 	''' </summary>
 	Private Function Gera_Contas_APagar_NF_Entrada(ByVal Cod_Entrada As String) As Boolean
+		Dim EmTransacao As Boolean = False
 		Try
 			' Only numeric codes reach the SQL text built from Cod_Entrada.
 			If IsNumeric(Cod_Entrada) = False Then Return False
@@ -301,6 +300,9 @@ Partial Public Class frm_Importar_NFe
 					RsEntrada = Nothing
 					Return True
 				End If
+
+				CnBanco.BeginTrans()
+				EmTransacao = True
 
 				frm_Principal.st_Status.Text = "Aguarde... Gerando Cabeçalho Titulos a Pagar."
 				Application.DoEvents()
@@ -337,6 +339,12 @@ Partial Public Class frm_Importar_NFe
 				.Close()
 				RsEntrada = Nothing
 			End With
+
+			If CodLancamento = 0 Then
+				CnBanco.RollbackTrans()
+				EmTransacao = False
+				Return False
+			End If
 
 			Dim VlRetencao As String = ""
 			Dim DescontarRetencao As Boolean = False
@@ -449,8 +457,12 @@ Partial Public Class frm_Importar_NFe
 
 			CodLancamento = 0
 
+			CnBanco.CommitTrans()
+			EmTransacao = False
+
 			Return True
 		Catch Ex As Exception
+			If EmTransacao = True Then CnBanco.RollbackTrans()
 			Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
 
 			Return False
