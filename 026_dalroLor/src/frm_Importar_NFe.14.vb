@@ -6,6 +6,8 @@ Partial Public Class frm_Importar_NFe
     Private Sub dgv_Pesquisa_KeyPress(sender As Object, e As KeyPressEventArgs) Handles dgv_Pesquisa.KeyPress
         Dim IndiceLinha, IndiceLinhaMais As Integer
 
+        If dgv_Pesquisa.CurrentRow Is Nothing Then Exit Sub
+
         IndiceLinha = dgv_Pesquisa.CurrentRow.Index
         IndiceLinhaMais = dgv_Pesquisa.CurrentRow.Index + 1
 
@@ -123,6 +125,9 @@ Partial Public Class frm_Importar_NFe
             Dim nrParcelaDto As NotasEmitidasParcelas
             Dim codigoPagarReceberParcelas As Integer
 
+            codigoPagarReceberParcelas = BuscarConfiguracaoDesconsiderarFinanceiroXml()
+            nrParcelaDto = BuscarParcelasNotaEmitida(codigoNota)
+
             ' The header must be inserted before the installments, because the installments are
             ' keyed by the CD_LANCAMENTO that this insert produces.
             sql = MontarQueryGerarFinanceiroInsertCabecalhoContasAPagar(codigoNota)
@@ -131,16 +136,20 @@ Partial Public Class frm_Importar_NFe
             ' The new title is found again by note code. This only works because the check above
             ' lets at most one title per note be created here.
             CodigoMaxTituloPagar = BuscarCodigoTitulo(codigoNota, "TBL_FINANCEIRO_TITULOS_APAGAR")
-            codigoPagarReceberParcelas = BuscarConfiguracaoDesconsiderarFinanceiroXml()
-            nrParcelaDto = BuscarParcelasNotaEmitida(codigoNota)
 
             ' A configuration value of 1 splits the title by the payment method's intervals. Any
             ' other value writes one installment copied from the note's installment row.
-            If codigoPagarReceberParcelas = 1 Then
-                InserirMultiplasParcelas("TBL_FINANCEIRO_TITULOS_APAGAR_PARCELAS", CodigoMaxTituloPagar, nrParcelaDto)
-            Else
-                InserirParcela("TBL_FINANCEIRO_TITULOS_APAGAR_PARCELAS", CodigoMaxTituloPagar, nrParcelaDto.nrParcela, nrParcelaDto.dtVencimento, nrParcelaDto.vlParcela)
-            End If
+            Try
+                If codigoPagarReceberParcelas = 1 Then
+                    InserirMultiplasParcelas("TBL_FINANCEIRO_TITULOS_APAGAR_PARCELAS", CodigoMaxTituloPagar, nrParcelaDto)
+                Else
+                    InserirParcela("TBL_FINANCEIRO_TITULOS_APAGAR_PARCELAS", CodigoMaxTituloPagar, nrParcelaDto.nrParcela, nrParcelaDto.dtVencimento, nrParcelaDto.vlParcela)
+                End If
+            Catch
+                Executar_Consulta("DELETE FROM dbo.TBL_FINANCEIRO_TITULOS_APAGAR_PARCELAS WHERE CD_LANCAMENTO = ?", CLng(Val(CodigoMaxTituloPagar)))
+                Executar_Consulta("DELETE FROM dbo.TBL_FINANCEIRO_TITULOS_APAGAR WHERE CD_LANCAMENTO = ?", CLng(Val(CodigoMaxTituloPagar)))
+                Throw
+            End Try
 
         Catch ex As Exception
             Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
@@ -157,6 +166,10 @@ Partial Public Class frm_Importar_NFe
         intervalosPagamento = _repositorioFaturamento.ObterIntervalosFormaPagamento(codigoFormaPagamento)
 
         Dim quantidadeParcelas = intervalosPagamento.Count
+        If quantidadeParcelas = 0 Then
+            InserirParcela(nomeTabela, codigoLancamento, parcela.nrParcela, parcela.dtVencimento, parcela.vlParcela)
+            Exit Sub
+        End If
         ' The note's installment value is split evenly and rounded to cents. Math.Round's default
         ' rounds a midpoint to the even digit. For example, 100.00 over 3 intervals gives 33.33
         ' each.
@@ -239,18 +252,25 @@ Partial Public Class frm_Importar_NFe
             Dim nrParcelaDto As NotasEmitidasParcelas
             Dim codigoPagarReceberParcelas As Integer
 
+            codigoPagarReceberParcelas = BuscarConfiguracaoDesconsiderarFinanceiroXml()
+            nrParcelaDto = BuscarParcelasNotaEmitida(codigoNota)
+
             sql = MontarQueryGerarFinanceiroInsertCabecalhoContasAReceber(codigoNota)
             cn.Execute(sql)
 
             CodigoMaxTituloReceber = BuscarCodigoTitulo(codigoNota, "TBL_FINANCEIRO_TITULOS_ARECEBER")
-            codigoPagarReceberParcelas = BuscarConfiguracaoDesconsiderarFinanceiroXml()
-            nrParcelaDto = BuscarParcelasNotaEmitida(codigoNota)
 
-            If codigoPagarReceberParcelas = 1 Then
-                InserirMultiplasParcelas("TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS", CodigoMaxTituloReceber, nrParcelaDto)
-            Else
-                InserirParcela("TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS", CodigoMaxTituloReceber, nrParcelaDto.nrParcela, nrParcelaDto.dtVencimento, nrParcelaDto.vlParcela)
-            End If
+            Try
+                If codigoPagarReceberParcelas = 1 Then
+                    InserirMultiplasParcelas("TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS", CodigoMaxTituloReceber, nrParcelaDto)
+                Else
+                    InserirParcela("TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS", CodigoMaxTituloReceber, nrParcelaDto.nrParcela, nrParcelaDto.dtVencimento, nrParcelaDto.vlParcela)
+                End If
+            Catch
+                Executar_Consulta("DELETE FROM dbo.TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS WHERE CD_LANCAMENTO = ?", CLng(Val(CodigoMaxTituloReceber)))
+                Executar_Consulta("DELETE FROM dbo.TBL_FINANCEIRO_TITULOS_ARECEBER WHERE CD_LANCAMENTO = ?", CLng(Val(CodigoMaxTituloReceber)))
+                Throw
+            End Try
         Catch ex As Exception
             Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
         End Try
@@ -283,10 +303,14 @@ Partial Public Class frm_Importar_NFe
         ' Only the first row of the result is read. If the note has several installment rows, the
         ' rest are ignored. If it has none, reading the fields raises an error, which the caller's
         ' handler reports.
-        parcelaNota.cdNota = rc.Fields("CD_NOTA").Value
-        parcelaNota.nrParcela = rc.Fields("NR_PARCELA").Value
-        parcelaNota.dtVencimento = rc.Fields("DT_VENCIMENTO").Value
-        parcelaNota.vlParcela = rc.Fields("VL_PARCELA").Value
+        Try
+            parcelaNota.cdNota = rc.Fields("CD_NOTA").Value
+            parcelaNota.nrParcela = rc.Fields("NR_PARCELA").Value
+            parcelaNota.dtVencimento = rc.Fields("DT_VENCIMENTO").Value
+            parcelaNota.vlParcela = rc.Fields("VL_PARCELA").Value
+        Finally
+            rc.Close()
+        End Try
 
         Return parcelaNota
     End Function
@@ -425,6 +449,7 @@ Partial Public Class frm_Importar_NFe
 
                 Procedures.Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, ws_Sql, Valida_wSql)
                 Valida_wSql = String.Empty
+                Try
                 If Rst.RecordCount = 0 Then
                     Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Gerencial, "Nenhum Registro com este Código", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                     ' Cancelling validation keeps focus in the field until a valid code is
@@ -448,7 +473,9 @@ Partial Public Class frm_Importar_NFe
                     Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Gerencial, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                 End If
 
-                Rst.Close()
+                Finally
+                    If Rst.State = ADODB.ObjectStateEnum.adStateOpen Then Rst.Close()
+                End Try
                 ws_Sql = Nothing
                 Rst = Nothing
             End If
