@@ -51,6 +51,7 @@ Partial Public Class frm_Importar_NFe
                     sql = String.Empty
 
                     If .RecordCount = 0 Then
+                        lbl_TipoDoc.Text = ""
                         Procedures.Provider_Erro(My.Forms.frm_Principal.ErrorProvider, txt_TipoDoc, "Nenhum Tipo de Documento com este Código", ErrorIconAlignment.MiddleLeft)
                         .Close()
                         rsTipoDoc = Nothing
@@ -247,6 +248,7 @@ Partial Public Class frm_Importar_NFe
                 End If
 
                 lbl_Entidade.Text = CStr(rsEntidade.Fields("DS_ENTIDADE").Value)
+                Procedures.Provider_Erro(My.Forms.frm_Principal.ErrorProvider, txt_Entidade, "", ErrorIconAlignment.MiddleLeft)
 
                 ' An entity without CPF/CNPJ still shows its name but leaves cnpjFiltro empty.
                 If rsEntidade.Fields("NR_CPFCNPJ").Value IsNot Nothing AndAlso Not IsDBNull(rsEntidade.Fields("NR_CPFCNPJ").Value) Then
