@@ -111,6 +111,7 @@ Partial Public Class frm_Importar_NFe
                 Application.DoEvents()
                 Dim rs As New Recordset
                 Dim Strsql As String = ""
+                Try
                 With rs
                     .ActiveConnection = CnBanco
                     .CursorLocation = CursorLocationEnum.adUseClient
@@ -157,6 +158,9 @@ Partial Public Class frm_Importar_NFe
                         Cod_Veiculo = STR
                     End If
                 End With
+                Finally
+                    Fechar_Recordset(rs)
+                End Try
             End If
 
             Gravar_Transportador = True
@@ -189,6 +193,7 @@ Partial Public Class frm_Importar_NFe
             If Not IsNumeric(Cod_Veiculo) Then        'Veiculo Inexistente
                 Dim rs As New Recordset
                 Dim SQL As String = ""
+                Try
                 With rs
                     .ActiveConnection = CnBanco
                     .CursorLocation = CursorLocationEnum.adUseClient
@@ -211,12 +216,22 @@ Partial Public Class frm_Importar_NFe
                     ' inserted.
                     Cod_Veiculo = Busca_Identity("TBL_ENTIDADES_VEICULOS")
                 End With
+                Finally
+                    Fechar_Recordset(rs)
+                End Try
             End If
 
         Catch ex As Exception
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
         End Try
     End Function
+
+    Private Sub Fechar_Recordset(ByVal rs As Recordset)
+        If rs.State = ObjectStateEnum.adStateOpen Then
+            If Not rs.BOF AndAlso Not rs.EOF Then rs.CancelUpdate()
+            rs.Close()
+        End If
+    End Sub
 
 #End Region
 
