@@ -32,7 +32,8 @@ Partial Public Class frm_Importar_NFe
         Dim Chave_Adicionadas As New HashSet(Of String)
 
         Dim comprado_construcao As Boolean? = Nothing
-        Dim rst_Banco As ADODB.Recordset
+        Dim rst_Banco As ADODB.Recordset = Nothing
+        Dim rst_Parcela As ADODB.Recordset = Nothing
         Dim cEntidade, nCNPJCPF, sSql As String
 
         Try
@@ -54,7 +55,7 @@ Partial Public Class frm_Importar_NFe
             rst_Banco.ActiveConnection = ConexaoBd.CnBanco
             rst_Banco.CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
-            Dim rst_Parcela As New ADODB.Recordset
+            rst_Parcela = New ADODB.Recordset
             rst_Parcela.ActiveConnection = ConexaoBd.CnBanco
             rst_Parcela.CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
@@ -63,6 +64,7 @@ Partial Public Class frm_Importar_NFe
 
                 '06/12/2023
                 cTransportador = "NULL"
+                cVeiculo = "NULL"
 
                 My.Forms.frm_Principal.st_Status.Text = "Aguarde... Buscando Fornecedor."
                 Application.DoEvents()
@@ -119,10 +121,14 @@ Partial Public Class frm_Importar_NFe
                 My.Forms.frm_Principal.st_Status.Text = "Aguarde... Buscando Cliente."
                 Application.DoEvents()
 
-                Dim cCnpjCpf = uObjNota.Destinatario.CNPJ
+                Dim cCnpjCpf = If(
+                    String.IsNullOrWhiteSpace(uObjNota.Destinatario.CNPJ),
+                    uObjNota.Destinatario.CPF,
+                    uObjNota.Destinatario.CNPJ
+                )
 
-                ' A missing destination CNPJ becomes 14 zeros, so it still takes the CNPJ mask and
-                ' the lookup has a value to compare.
+                ' The CPF is used when the destination has no CNPJ. With neither, 14 zeros are
+                ' used, so it still takes the CNPJ mask and the lookup has a value to compare.
                 If Trim(cCnpjCpf) = "" Then
                     cCnpjCpf = "00000000000000"
                 End If
@@ -151,7 +157,7 @@ Partial Public Class frm_Importar_NFe
                 ' only if that also finds nothing.
                 If Not Gravar_Cliente(cCliente, uObjNota.Destinatario, comprado_construcao) Then
 
-                    cCliente = Busca_Campo_Tabela(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "CD_ENTIDADE", "TBL_ENTIDADES", "DBO.NUMEROS_STRING(NR_CPFCNPJ) = '" & Replace(uObjNota.Destinatario.CNPJ, "'", "''") & "' AND X_CLIENTE = 1", "", "")
+                    cCliente = Busca_Campo_Tabela(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "CD_ENTIDADE", "TBL_ENTIDADES", "DBO.NUMEROS_STRING(NR_CPFCNPJ) = '" & Replace(If(String.IsNullOrWhiteSpace(uObjNota.Destinatario.CNPJ), uObjNota.Destinatario.CPF, uObjNota.Destinatario.CNPJ), "'", "''") & "' AND X_CLIENTE = 1", "", "")
 
                     If Not IsNumeric(cCliente) Then
                         If Not Gravar_Cliente(cCliente, uObjNota.Destinatario, comprado_construcao) Then
@@ -318,7 +324,7 @@ Partial Public Class frm_Importar_NFe
                                 ConfiguracaoMateriaisFornecedor = Get_Configuracoes_Materiais_Fornecedor(produto.cProd, cEntidade)
                             End If
 
-                            ' An empty code is kept as "" and an empty description as "NULL". The
+                            ' An empty code is kept as "" and an empty description as Nothing. The
                             ' item receives them only when the code is numeric.
                             If Codigo_CME <> "" Then
                                 cCodigoCme = Codigo_CME
@@ -328,7 +334,7 @@ Partial Public Class frm_Importar_NFe
                             If Descricao_CME <> "" Then
                                 cDescricaoCme = Descricao_CME
                             Else
-                                cDescricaoCme = "NULL"
+                                cDescricaoCme = Nothing
                             End If
 
                             Cod_Material_Sincronizado = ""
@@ -345,7 +351,7 @@ Partial Public Class frm_Importar_NFe
                                     If Not String.IsNullOrEmpty(ConfiguracaoMateriaisFornecedor.DescricaoCme) Then
                                         cDescricaoCme = ConfiguracaoMateriaisFornecedor.DescricaoCme
                                     Else
-                                        cDescricaoCme = "NULL"
+                                        cDescricaoCme = Nothing
                                     End If
                                 End If
                                 If (ConfiguracaoMateriaisFornecedor.CodigoUnidadeConversao > 0) Then
@@ -583,7 +589,7 @@ Partial Public Class frm_Importar_NFe
                             '04/08/2025
                             If Not String.IsNullOrEmpty(produto.DetExport.chNFeItem) Then
                                 obj_Importar.NumeroChaveExportacaoItem = produto.DetExport.chNFeItem
-                                obj_Importar.QuantidadeExportacao = CDec(produto.DetExport.qExport)
+                                obj_Importar.QuantidadeExportacao = CDec(Replace(produto.DetExport.qExport, ".", ","))
                             End If
 
                             '07/05/2025
@@ -657,6 +663,9 @@ Partial Public Class frm_Importar_NFe
                 Nothing
             )
             Exit Sub
+        Finally
+            If rst_Banco IsNot Nothing AndAlso rst_Banco.State = ADODB.ObjectStateEnum.adStateOpen Then rst_Banco.Close()
+            If rst_Parcela IsNot Nothing AndAlso rst_Parcela.State = ADODB.ObjectStateEnum.adStateOpen Then rst_Parcela.Close()
         End Try
     End Sub
 #End Region
