@@ -11,10 +11,11 @@ Partial Public Class frm_Importar_NFe
             Dim Codigo_Fornecedor As String = "1"
             Dim Codigo_Filial_NF_Entrada As String = ""
             Dim Cd_Produtos_Nao_Cadastrados As String = ""
+            Dim Fornecedor_Cabecalho As String = ""
 
             frm_Principal.st_Status.Text = "Aguarde... Buscando Cód. Entidade Filial"
             Application.DoEvents()
-            Codigo_Filial_NF_Entrada = Busca_Campo_Tabela(Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, "CD_ENTIDADE", "TBL_EMPRESAS_FILIAIS", "CD_FILIAL = " & Codigo_Filial, "", "")
+            Codigo_Filial_NF_Entrada = Busca_Campo_Tabela(Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, "CD_ENTIDADE", "TBL_EMPRESAS_FILIAIS", "CD_FILIAL = " & Codigo_Filial & " AND CD_EMPRESA = " & Codigo_Empresa, "", "")
 
             ' Commits a pending checkbox edit so the row the user just ticked is read as selected.
             dgv_Pesquisa.EndEdit()
@@ -59,10 +60,11 @@ Partial Public Class frm_Importar_NFe
                                         If Codigo_Fornecedor <> "" Then
                                             If Not IsNumeric(Busca_Campo_Tabela(Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, "CD_MATERIAL", "TBL_MATERIAIS_FORNECEDOR", "CD_MATERIAL_FORNECEDOR = '" & Replace(.Fields!CD_MATERIAL.Value.ToString(), "'", "''") & "' AND CD_FORNECEDOR = " & Codigo_Fornecedor, "", "")) Then
 
-                                                ' The header is found by searching the text already
-                                                ' built, so each supplier gets one header however
-                                                ' many of its items are missing.
-                                                If Cd_Produtos_Nao_Cadastrados.IndexOf("PRODUTOS NÃO CONFIGURADOS PARA O FORNECEDOR: " & Codigo_Fornecedor) < 0 Then
+                                                ' A header is written when the supplier differs from the
+                                                ' one whose header was written last and the item is not
+                                                ' yet listed, so items always follow their own supplier.
+                                                If Codigo_Fornecedor <> Fornecedor_Cabecalho AndAlso Cd_Produtos_Nao_Cadastrados.IndexOf(String.Format("{0,-11}", .Fields!CD_MATERIAL.Value & ": ") & .Fields!DS_MATERIAL.Value) < 0 Then
+                                                    Fornecedor_Cabecalho = Codigo_Fornecedor
                                                     Cd_Produtos_Nao_Cadastrados &= vbNewLine & "******************************************************************************" & vbNewLine
                                                     Cd_Produtos_Nao_Cadastrados &= "PRODUTOS NÃO CONFIGURADOS PARA O FORNECEDOR: " & Codigo_Fornecedor & vbNewLine
                                                     Cd_Produtos_Nao_Cadastrados &= "******************************************************************************" & vbNewLine
