@@ -23,6 +23,11 @@ Partial Public Class frm_Importar_NFe
 				Return
 			End If
 		End If
+		Dim rs_notas As New Recordset
+		Dim rs_nota_itens As New Recordset
+		Dim rs_deducoes As New Recordset
+		Dim rs_x As New Recordset
+		Dim rs_nota_itens_mva As New Recordset
 		Try
 			Dim codImportado As Long = 0
 
@@ -61,11 +66,6 @@ Partial Public Class frm_Importar_NFe
 			frm_Principal.st_Status.Text = "Aguarde... Verificando se Utiliza Grade Tributária."
 			Application.DoEvents()
 			Dim sp_grade As String = Funcoes.Busca_Campo_Tabela(MethodBase.GetCurrentMethod.Name, Me.Name, "X_UTILIZA_GRADE_TRIBUTARIA", "TBL_TIPO_DOCUMENTOS", "CD_TIPODOCUMENTO = " & txt_TipoDoc.Text, "", "")
-			Dim rs_notas As New Recordset
-			Dim rs_nota_itens As New Recordset
-			Dim rs_deducoes As New Recordset
-			Dim rs_x As New Recordset
-			Dim rs_nota_itens_mva As New Recordset
 
 			rs_notas.ActiveConnection = ConexaoBd.CnBanco : rs_notas.CursorLocation = CursorLocationEnum.adUseClient
 			rs_nota_itens.ActiveConnection = ConexaoBd.CnBanco : rs_nota_itens.CursorLocation = CursorLocationEnum.adUseClient
@@ -116,7 +116,7 @@ Partial Public Class frm_Importar_NFe
 
 						cod_entidade_filial = Funcoes.Busca_Campo_Tabela(MethodBase.GetCurrentMethod.Name, Me.Name, "CD_ENTIDADE", "TBL_EMPRESAS_FILIAIS", "CD_FILIAL = " & cd_Status_Filial & " AND CD_EMPRESA = " & cd_empresa, "", "")
 
-						DS_CCF = Funcoes.Busca_Campo_Tabela(MethodBase.GetCurrentMethod.Name, Me.Name, "CD_ENTIDADE", "TBL_EMPRESAS_FILIAIS", "CD_FILIAL = " & cd_Status_Filial, "", "")
+						DS_CCF = Funcoes.Busca_Campo_Tabela(MethodBase.GetCurrentMethod.Name, Me.Name, "CD_ENTIDADE", "TBL_EMPRESAS_FILIAIS", "CD_FILIAL = " & cd_Status_Filial & " AND CD_EMPRESA = " & cd_empresa, "", "")
 
 						codImportado = 0
 
@@ -129,7 +129,7 @@ Partial Public Class frm_Importar_NFe
 
 						frm_Principal.st_Status.Text = "Aguarde... Gerando Cabeçalho NF-e : " & rs_notas.Fields("NR_DOCUMENTO").Value
 						Application.DoEvents()
-						If cd_Cliente_Fornecedor = 0 Then
+						If Val(cd_Cliente_Fornecedor) = 0 Then
 							MsgBox("Fornecedor não cadastrado.", vbInformation, My.Application.Info.Title)
 							Exit Sub
 						End If
@@ -585,7 +585,7 @@ Partial Public Class frm_Importar_NFe
 												"             DT_ATUALIZACAO, " &
 												"             CD_CARTEIRA, " &
 												"             CD_PAGAMENTO)" &
-												" SELECT                                   " & codImportado & ", " & Cd_parcela & ", " & Codigo_Usuario & "," & Codigo_Usuario & ", DT_VENCIMENTO, VL_PARCELA, DT_VENCIMENTO,  DT_VENCIMENTO, " & txt_Carteira.Text & "," & Funcoes.Busca_Identity("TBL_NOTAS_EMITIDAS_FORMAS_PAGAMENTO") & " FROM DBO.TMP_NFE_IMPORTAR_PARCELAS WHERE CD_ID = " & .Fields("CD_ID").Value)
+												" SELECT                                   " & codImportado & ", " & Cd_parcela & ", " & Codigo_Usuario & "," & Codigo_Usuario & ", DT_VENCIMENTO, VL_PARCELA, GETDATE(),  GETDATE(), " & txt_Carteira.Text & "," & Funcoes.Busca_Identity("TBL_NOTAS_EMITIDAS_FORMAS_PAGAMENTO") & " FROM DBO.TMP_NFE_IMPORTAR_PARCELAS WHERE CD_ID = " & .Fields("CD_ID").Value)
 											Cd_parcela = Cd_parcela + 1
 											.MoveNext()
 										Loop
@@ -640,6 +640,10 @@ Partial Public Class frm_Importar_NFe
 			Cursor.Current = Cursors.Default
 		Catch ex As Exception
 			Procedures.Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento:   " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+		Finally
+			If rs_notas IsNot Nothing AndAlso rs_notas.State = 1 Then rs_notas.Close()
+			If rs_nota_itens IsNot Nothing AndAlso rs_nota_itens.State = 1 Then rs_nota_itens.Close()
+			If rs_deducoes IsNot Nothing AndAlso rs_deducoes.State = 1 Then rs_deducoes.Close()
 		End Try
 	End Sub
 #End Region
