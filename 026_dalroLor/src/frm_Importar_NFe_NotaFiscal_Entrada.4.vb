@@ -136,8 +136,10 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
                             btn_Lote.Enabled = True
                             lbl_Lote.Enabled = True
 
+                            .Close()
                             Exit For
                         End If
+                        .Close()
                     End With
                 End If
             Next
