@@ -22,7 +22,7 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
             Dim X_CD_CME_FUF As String = If(IsNumeric(txt_CME_FUF.Text), txt_CME_FUF.Text, "NULL")
             ' This is this branch's entity code. A supplier equal to it means the invoice came
             ' from another branch of the same company.
-            Dim X_CFOP_Referencia_Empresa As String = Funcoes.retornarValorConsulta(Of String)($"SELECT CD_ENTIDADE FROM TBL_EMPRESAS_FILIAIS WHERE CD_FILIAL = {Codigo_Filial}", "", False)
+            Dim X_CFOP_Referencia_Empresa As String = Funcoes.retornarValorConsulta(Of String)($"SELECT CD_ENTIDADE FROM TBL_EMPRESAS_FILIAIS WHERE CD_FILIAL = {Codigo_Filial} AND CD_EMPRESA = {Codigo_Empresa}", "", False)
             Dim X_CD_FORNECEDOR As String = ""
             Dim X_cd_item_fornecedor As String = ""
             Dim X_CD_GRADE_TRIBUTARIA As String = If(IsNumeric(txt_Grade_Tributaria.Text), txt_Grade_Tributaria.Text, "NULL")
@@ -34,8 +34,12 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
             Dim X_Importar_Produto As Boolean
             Dim Lbl_Controla_Armamentos As Boolean = False
 
-            ' X_CD_FORNECEDOR is compared with the company entity code in every row below.
-            Gravar_Fornecedor(X_CD_FORNECEDOR)
+            ' X_CD_FORNECEDOR is compared with the company entity code in every row below. Without a
+            ' supplier nothing is registered.
+            If Not Gravar_Fornecedor(X_CD_FORNECEDOR) Then
+                Procedures.Loading_Fim(False)
+                Exit Sub
+            End If
 
             For Row = 0 To dgv_Produtos.SelectedRows.Count - 1
 
@@ -63,7 +67,8 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
                 Else
 
                     ' When the supplier is this company's own entity, the product is matched by
-                    ' code. Otherwise it is matched by exact description, with quotes doubled.
+                    ' code. Otherwise it is matched by exact description, as typed (quotes doubled)
+                    ' or as an import stores it (quotes removed).
                     If X_CD_FORNECEDOR = X_CFOP_Referencia_Empresa Then
 
                         ' Caso Importação de Filial
@@ -72,7 +77,7 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
                     Else
 
                         ' Caso Importação de Fornecedor  
-                        X_CD_MATERIAL_X = Funcoes.Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "CD_MATERIAL", "TBL_MATERIAIS", "DS_MATERIAL = '" & Replace(Convert.ToString(dgv_Produtos.SelectedRows(Row).Cells("DS_MATERIAL").Value), "'", "''") & "'", "", "")
+                        X_CD_MATERIAL_X = Funcoes.Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "CD_MATERIAL", "TBL_MATERIAIS", "DS_MATERIAL IN ('" & Replace(Convert.ToString(dgv_Produtos.SelectedRows(Row).Cells("DS_MATERIAL").Value), "'", "''") & "', '" & Replace(Convert.ToString(dgv_Produtos.SelectedRows(Row).Cells("DS_MATERIAL").Value), "'", "") & "')", "", "")
 
                     End If
 
@@ -89,7 +94,7 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
                     Else
 
                         ' Caso Produto Novo 
-                        If Not dgv_Produtos.SelectedRows(Row).Cells("PR_REDUCAO").Value Is Nothing Then
+                        If Not dgv_Produtos.SelectedRows(Row).Cells("PR_REDUCAO").Value Is Nothing AndAlso Not IsDBNull(dgv_Produtos.SelectedRows(Row).Cells("PR_REDUCAO").Value) Then
                             X_PR_Redutor = NumeroSql(dgv_Produtos.SelectedRows(Row).Cells("PR_REDUCAO").Value)
                         End If
 
@@ -98,7 +103,7 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
                         If IsNumeric(txt_PrICMS_DUF.Text) AndAlso CDec(txt_PrICMS_DUF.Text) > 0 Then
                             X_AL_ICMS = Replace(txt_PrICMS_DUF.Text, ",", ".")
                         Else
-                            X_AL_ICMS = If(Not dgv_Produtos.SelectedRows(Row).Cells("AL_ICMS").Value Is Nothing, NumeroSql(dgv_Produtos.SelectedRows(Row).Cells("AL_ICMS").Value), X_AL_ICMS)
+                            X_AL_ICMS = If(Not dgv_Produtos.SelectedRows(Row).Cells("AL_ICMS").Value Is Nothing AndAlso Not IsDBNull(dgv_Produtos.SelectedRows(Row).Cells("AL_ICMS").Value), NumeroSql(dgv_Produtos.SelectedRows(Row).Cells("AL_ICMS").Value), X_AL_ICMS)
                         End If
 
                     End If
@@ -203,10 +208,10 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
 
                             If Variaveis.Nr_Prefixo_Codigo_Barras > 0 AndAlso X_CD_MATERIAL_X <= 999999999 Then
 
-                                ' Only the first three digits of the material code are used,
-                                ' zero-padded: code 42 gives "042" and code 12345 gives "123". The
-                                ' check digit is then appended.
-                                X_CD_CODBARRA = Variaveis.Nr_Prefixo_Codigo_Barras & Format(CDbl(Mid(X_CD_MATERIAL_X, 1, 3)), "000")
+                                ' The whole material code follows the prefix, zero-padded to at
+                                ' least three digits: code 42 gives "042" and code 12345 gives
+                                ' "12345". The check digit is then appended.
+                                X_CD_CODBARRA = Variaveis.Nr_Prefixo_Codigo_Barras & Format(CDbl(X_CD_MATERIAL_X), "000")
                                 X_CD_CODBARRA = X_CD_CODBARRA & Funcoes.EAN13_DV(X_CD_CODBARRA)
 
                             End If

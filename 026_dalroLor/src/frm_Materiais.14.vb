@@ -698,15 +698,12 @@ Partial Public Class frm_Materiais
                     ' A prefix that is non-blank but not above zero generates nothing, and the
                     ' "789" branch is not tried either.
                     If Nr_Prefixo_Codigo_Barras > 0 Then
-                        ' The same nine-digit limit as the "789" branch applies here, although
-                        ' only three characters of the code are used below.
+                        ' The same nine-digit limit as the "789" branch applies here.
                         If ObterTamanhoCorretoCodigo(txt_Codigo.Text) <= 999999999 Then
-                            ' Only the first three characters of txt_Codigo, padded to three
-                            ' digits, follow the prefix: code "45678" adds "456" and code "5" adds
-                            ' "005". Codes sharing those three characters get the same digits
-                            ' before the check digit. With a nine-digit prefix this makes twelve
-                            ' digits.
-                            txt_CodBarras.Text = Nr_Prefixo_Codigo_Barras & Format(CDbl(Mid(txt_Codigo.Text, 1, 3)), "000")
+                            ' The whole of txt_Codigo, padded to at least three digits, follows
+                            ' the prefix: code "45678" adds "45678" and code "5" adds "005". With a
+                            ' nine-digit prefix and a code up to 999 this makes twelve digits.
+                            txt_CodBarras.Text = Nr_Prefixo_Codigo_Barras & Format(CDbl(txt_Codigo.Text), "000")
                             ' EAN13_DV's result is appended to the digits built above, which makes
                             ' thirteen digits with a nine-digit prefix.
                             txt_CodBarras.Text = txt_CodBarras.Text & Funcoes.EAN13_DV(txt_CodBarras.Text)
