@@ -113,9 +113,9 @@ Partial Public Class frm_Importar_NFCom
         ' With multiple orders allowed the field can come back as several codes joined by ';'. A
         ' single code never enters this branch, so the list keeps whatever it held before.
         If txt_Ordem_Compra.Text.Contains(";") Then
-            ' Every segment must convert to an integer: "12;15" gives [12, 15], while an empty
-            ' segment, as from a trailing ';', makes CType throw.
-            _listaCodigosOrdensCompra = txt_Ordem_Compra.Text.Split(";"c).Select(Function(x) CType(x, Integer)).ToList
+            ' Every segment must convert to an integer: "12;15" gives [12, 15]. Empty segments,
+            ' as from a trailing ';', are left out.
+            _listaCodigosOrdensCompra = txt_Ordem_Compra.Text.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries).Select(Function(x) CType(x, Integer)).ToList
         End If
 
         ' Runs the same check as leaving the field, with a fresh CancelEventArgs whose Cancel

@@ -175,9 +175,9 @@ Partial Public Class frm_Importar_NFCom_NotaFiscal_Entrada
         ' _listaCodigosOrdensCompra as it was before. Example: "12;15" becomes the list {12, 15}.
         If txt_Ordem_Compra.Text.Contains(";") Then
 
-            ' Every segment between semicolons must convert with CInt. An empty or non-numeric
-            ' segment throws, and this handler has no Try.
-            _listaCodigosOrdensCompra = txt_Ordem_Compra.Text.Split(";"c).Select(Function(x) CInt(x)).ToList()
+            ' Every segment between semicolons must convert with CInt; empty segments are left
+            ' out. A non-numeric segment throws, and this handler has no Try.
+            _listaCodigosOrdensCompra = txt_Ordem_Compra.Text.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries).Select(Function(x) CInt(x)).ToList()
 
         End If
 

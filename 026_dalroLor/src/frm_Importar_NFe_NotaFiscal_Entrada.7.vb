@@ -216,7 +216,7 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
             If Not String.IsNullOrEmpty(txt_Ordem_Compra.Text) Then
                 ' This runs before the numeric check, so a multi-order entry like "12;15" fills
                 ' the list even though the lookup below is skipped for it.
-                _listaCodigosOrdensCompra = txt_Ordem_Compra.Text.Split(";"c).Select(Function(x) CInt(x)).ToList()
+                _listaCodigosOrdensCompra = txt_Ordem_Compra.Text.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries).Select(Function(x) CInt(x)).ToList()
             End If
 
             ' Only a single numeric code is looked up; text holding ";" takes the Else branch,
@@ -320,7 +320,7 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
             ' The list is rebuilt here only for multi-order text; a single code is parsed again
             ' inside the Validating call.
             If txt_Ordem_Compra.Text.Contains(";") Then
-                _listaCodigosOrdensCompra = txt_Ordem_Compra.Text.Split(";"c).Select(Function(x) CInt(x)).ToList()
+                _listaCodigosOrdensCompra = txt_Ordem_Compra.Text.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries).Select(Function(x) CInt(x)).ToList()
             End If
 
             Dim e0 As New CancelEventArgs
