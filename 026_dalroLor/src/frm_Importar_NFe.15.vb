@@ -58,14 +58,16 @@ Partial Public Class frm_Importar_NFe
                         Exit Sub
                     End If
 
+                    Try
                     lbl_TipoDoc.Text = CStr(.Fields("DS_TIPODOCUMENTO").Value)
                     Procedures.Provider_Erro(My.Forms.frm_Principal.ErrorProvider, txt_TipoDoc, "", ErrorIconAlignment.MiddleLeft)
                     ' Only CD_OPERACAO = 1 enables the status combo and marks the document as an
                     ' entry.
                     cmbStatusNotaCompra.Enabled = .Fields("CD_OPERACAO").Value = 1
                     tipoDocumentoEntrada = .Fields("CD_OPERACAO").Value = 1
-
-                    .Close()
+                    Finally
+                        If .State <> ADODB.ObjectStateEnum.adStateClosed Then .Close()
+                    End Try
                     rsTipoDoc = Nothing
                 End With
             Else
@@ -247,6 +249,7 @@ Partial Public Class frm_Importar_NFe
                     Exit Sub
                 End If
 
+                Try
                 lbl_Entidade.Text = CStr(rsEntidade.Fields("DS_ENTIDADE").Value)
                 Procedures.Provider_Erro(My.Forms.frm_Principal.ErrorProvider, txt_Entidade, "", ErrorIconAlignment.MiddleLeft)
 
@@ -255,8 +258,9 @@ Partial Public Class frm_Importar_NFe
                     cnpjFiltro = UtilitarioTexto.RemoverFormatacaoCnpjCpf(CStr(rsEntidade.Fields("NR_CPFCNPJ").Value))
                     Procedures.Provider_Erro(My.Forms.frm_Principal.ErrorProvider, txt_Entidade, "", ErrorIconAlignment.MiddleLeft)
                 End If
-
-                rsEntidade.Close()
+                Finally
+                    If rsEntidade.State <> ADODB.ObjectStateEnum.adStateClosed Then rsEntidade.Close()
+                End Try
                 rsEntidade = Nothing
             Else
                 ' Non-numeric or empty text, unlike the document type, is not flagged as an error.

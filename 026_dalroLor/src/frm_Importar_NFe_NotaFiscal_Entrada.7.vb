@@ -66,6 +66,7 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
                 Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, Tabela, Complemento)
                 Complemento = String.Empty
 
+                Try
                 ' Comparing an Integer with Nothing is a test for zero, so this branch means no
                 ' matching row.
                 If Tb.RecordCount = Nothing Then
@@ -75,8 +76,9 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
                     lbl_Tipo_Item.Text = Tb.Fields("DS_TIPOITEM").Value
                     Provider_Erro(frm_Principal.ErrorProvider, txt_Tipo_Item, "", ErrorIconAlignment.MiddleLeft)
                 End If
-
-                Tb.Close()
+                Finally
+                    If Tb.State <> ADODB.ObjectStateEnum.adStateClosed Then Tb.Close()
+                End Try
                 Tabela = Nothing
                 Tb = Nothing
             Else
@@ -149,6 +151,7 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
                 Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, Tabela, Complemento)
                 Complemento = String.Empty
 
+                Try
                 If Tb.RecordCount = Nothing Then
                     Provider_Erro(frm_Principal.ErrorProvider, txt_SubGrupo, "Nenhum Sub-Grupo com este Código.", ErrorIconAlignment.MiddleLeft)
                     e.Cancel = True
@@ -156,8 +159,9 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
                     lbl_SubGrupo.Text = Tb.Fields("DS_SUBGRUPO").Value
                     Provider_Erro(frm_Principal.ErrorProvider, txt_SubGrupo, "", ErrorIconAlignment.MiddleLeft)
                 End If
-
-                Tb.Close()
+                Finally
+                    If Tb.State <> ADODB.ObjectStateEnum.adStateClosed Then Tb.Close()
+                End Try
                 Tabela = Nothing
                 Tb = Nothing
             Else
@@ -241,6 +245,7 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
                 Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, Tabela, Complemento)
                 Complemento = String.Empty
 
+                Try
                 If Tb.RecordCount = Nothing Then
                     Provider_Erro(frm_Principal.ErrorProvider, txt_Ordem_Compra, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
                     e.Cancel = True
@@ -275,8 +280,9 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
                     txt_FrPagto.Text = Tb.Fields("CD_FORMA_PAGAMENTO").Value
                     txt_FrPagto_Validating(Me, e1)
                 End If
-
-                Tb.Close()
+                Finally
+                    If Tb.State <> ADODB.ObjectStateEnum.adStateClosed Then Tb.Close()
+                End Try
                 Tabela = Nothing
                 Tb = Nothing
             Else
@@ -415,6 +421,7 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
                 Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, Tabela, Complemento)
                 Complemento = String.Empty
 
+                Try
                 If Tb.RecordCount = Nothing Then
                     Provider_Erro(frm_Principal.ErrorProvider, txt_CME_FUF, "Nenhuma Natureza com este Código.", ErrorIconAlignment.MiddleLeft)
                     e.Cancel = True
@@ -422,8 +429,9 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
                     lbl_CME_FUF.Text = Tb.Fields("DS_CME").Value
                     Provider_Erro(frm_Principal.ErrorProvider, txt_CME_FUF, "", ErrorIconAlignment.MiddleLeft)
                 End If
-
-                Tb.Close()
+                Finally
+                    If Tb.State <> ADODB.ObjectStateEnum.adStateClosed Then Tb.Close()
+                End Try
                 Tabela = Nothing
                 Tb = Nothing
             Else
@@ -503,6 +511,7 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
                 Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, Tabela, Complemento)
                 Complemento = String.Empty
 
+                Try
                 If Tb.RecordCount = Nothing Then
                     Provider_Erro(frm_Principal.ErrorProvider, txt_CME_DUF, "Nenhuma Natureza com este Código.", ErrorIconAlignment.MiddleLeft)
                     e.Cancel = True
@@ -510,8 +519,9 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
                     lbl_CME_DUF.Text = Tb.Fields("DS_CME").Value
                     Provider_Erro(frm_Principal.ErrorProvider, txt_CME_DUF, "", ErrorIconAlignment.MiddleLeft)
                 End If
-
-                Tb.Close()
+                Finally
+                    If Tb.State <> ADODB.ObjectStateEnum.adStateClosed Then Tb.Close()
+                End Try
                 Tabela = Nothing
                 Tb = Nothing
             Else

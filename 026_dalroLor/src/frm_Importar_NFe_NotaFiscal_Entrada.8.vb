@@ -86,6 +86,7 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
                 Procedures.Abrir_RecordSet(MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst_Pesquisa, Cmd)
                 Cmd = String.Empty
 
+                Try
                 If Rst_Pesquisa.RecordCount = 0 Then
                     Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Grade_Tributaria, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
                     ' Cancelling keeps focus in the field until an existing code is typed or the
@@ -94,12 +95,13 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
                     e.Cancel = True
                 Else
                     ' A NULL description makes this assignment throw. The Catch then reports it,
-                    ' and the Close below is skipped.
+                    ' after the Finally below has closed the recordset.
                     lbl_Grade_Tributaria.Text = Rst_Pesquisa.Fields("DS_GRADE").Value
                     Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Grade_Tributaria, "", ErrorIconAlignment.MiddleLeft)
                 End If
-
-                Rst_Pesquisa.Close()
+                Finally
+                    If Rst_Pesquisa.State <> ADODB.ObjectStateEnum.adStateClosed Then Rst_Pesquisa.Close()
+                End Try
                 Rst_Pesquisa = Nothing
             Else
                 ' Text that is not numeric clears the description and the icon without a query and
@@ -174,6 +176,7 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
                 Procedures.Abrir_RecordSet(MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst_Pesquisa, Cmd)
                 Cmd = String.Empty
 
+                Try
                 If Rst_Pesquisa.RecordCount = 0 Then
                     Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Lote, "Nenhum Registro Encontrado com este Código.", ErrorIconAlignment.MiddleLeft)
                     e.Cancel = True
@@ -181,8 +184,9 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
                     lbl_Lote.Text = Rst_Pesquisa.Fields("DS_LOTE").Value
                     Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Lote, "", ErrorIconAlignment.MiddleLeft)
                 End If
-
-                Rst_Pesquisa.Close()
+                Finally
+                    If Rst_Pesquisa.State <> ADODB.ObjectStateEnum.adStateClosed Then Rst_Pesquisa.Close()
+                End Try
                 Rst_Pesquisa = Nothing
             Else
                 lbl_Lote.Text = ""
@@ -261,6 +265,7 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
                 Procedures.Abrir_RecordSet(MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst_Pesquisa, Cmd)
                 Cmd = String.Empty
 
+                Try
                 If Rst_Pesquisa.RecordCount = 0 Then
                     Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Contabil, "Nenhuma Conta Contábil com este Código", ErrorIconAlignment.MiddleLeft)
                     e.Cancel = True
@@ -268,8 +273,9 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
                     lbl_Conta_Contabil.Text = Rst_Pesquisa.Fields("DS_CONTA").Value
                     Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Contabil, "", ErrorIconAlignment.MiddleLeft)
                 End If
-
-                Rst_Pesquisa.Close()
+                Finally
+                    If Rst_Pesquisa.State <> ADODB.ObjectStateEnum.adStateClosed Then Rst_Pesquisa.Close()
+                End Try
                 Rst_Pesquisa = Nothing
             Else
                 lbl_Conta_Contabil.Text = ""
@@ -344,6 +350,7 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
                 Procedures.Abrir_RecordSet(MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst_Pesquisa, Cmd)
                 Cmd = String.Empty
 
+                Try
                 If Rst_Pesquisa.RecordCount = 0 Then
                     Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Historico, "Nenhum Registro Encontrado com este Código.", ErrorIconAlignment.MiddleLeft)
                     e.Cancel = True
@@ -351,8 +358,9 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
                     lbl_Historico.Text = Rst_Pesquisa.Fields("DS_HISTORICO").Value
                     Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Historico, "", ErrorIconAlignment.MiddleLeft)
                 End If
-
-                Rst_Pesquisa.Close()
+                Finally
+                    If Rst_Pesquisa.State <> ADODB.ObjectStateEnum.adStateClosed Then Rst_Pesquisa.Close()
+                End Try
                 Rst_Pesquisa = Nothing
             Else
                 lbl_Historico.Text = ""
@@ -430,6 +438,7 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
                 Procedures.Abrir_RecordSet(MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst_Pesquisa, Cmd)
                 Cmd = String.Empty
 
+                Try
                 If Rst_Pesquisa.RecordCount = 0 Then
                     Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Almoxarifado, "Nenhum Registro Encontrado com este Código.", ErrorIconAlignment.MiddleLeft)
                     e.Cancel = True
@@ -437,8 +446,9 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
                     lbl_Almoxarifado.Text = Rst_Pesquisa.Fields("DS_ALMOXARIFADO").Value
                     Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Almoxarifado, "", ErrorIconAlignment.MiddleLeft)
                 End If
-
-                Rst_Pesquisa.Close()
+                Finally
+                    If Rst_Pesquisa.State <> ADODB.ObjectStateEnum.adStateClosed Then Rst_Pesquisa.Close()
+                End Try
                 Rst_Pesquisa = Nothing
             Else
                 lbl_Almoxarifado.Text = ""
