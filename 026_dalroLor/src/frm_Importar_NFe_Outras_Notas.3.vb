@@ -215,6 +215,8 @@ Partial Public Class frm_Importar_NFe_Outras_Notas
 
                 Dim Query As String = ""
 
+                Try
+
                 With rst_Cadastro_Entidade
                     .ActiveConnection = ConexaoBd.CnBanco
                     .CursorLocation = CursorLocationEnum.adUseClient
@@ -258,6 +260,13 @@ Partial Public Class frm_Importar_NFe_Outras_Notas
                     CD_TRANPORTADORA = Busca_Identity("TBL_ENTIDADES")
 
                 End With
+
+                Catch
+                    If rst_Cadastro_Entidade.State = ObjectStateEnum.adStateOpen AndAlso Not rst_Cadastro_Entidade.BOF AndAlso Not rst_Cadastro_Entidade.EOF Then rst_Cadastro_Entidade.CancelUpdate()
+                    Throw
+                Finally
+                    If rst_Cadastro_Entidade.State = ObjectStateEnum.adStateOpen Then rst_Cadastro_Entidade.Close()
+                End Try
 
             End If
 
@@ -387,6 +396,8 @@ Partial Public Class frm_Importar_NFe_Outras_Notas
 
                 Dim Query As String = ""
 
+                Try
+
                 With rst_Cadastro_Entidade
                     .ActiveConnection = ConexaoBd.CnBanco
                     .CursorLocation = CursorLocationEnum.adUseClient
@@ -434,6 +445,13 @@ Partial Public Class frm_Importar_NFe_Outras_Notas
                     End If
 
                 End With
+
+                Catch
+                    If rst_Cadastro_Entidade.State = ObjectStateEnum.adStateOpen AndAlso Not rst_Cadastro_Entidade.BOF AndAlso Not rst_Cadastro_Entidade.EOF Then rst_Cadastro_Entidade.CancelUpdate()
+                    Throw
+                Finally
+                    If rst_Cadastro_Entidade.State = ObjectStateEnum.adStateOpen Then rst_Cadastro_Entidade.Close()
+                End Try
 
             End If
 
