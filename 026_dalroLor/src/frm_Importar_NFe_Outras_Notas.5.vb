@@ -114,9 +114,10 @@ Partial Public Class frm_Importar_NFe_Outras_Notas
                     'BUSCA CADASTRO DA EMPRESA
                     frm_Principal.st_Status.Text = "Aguarde... Buscando Cód. Entidade Filial"
                     Application.DoEvents()
-                    Dim Cd_Entidade_Destinatario As String = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "CD_ENTIDADE", "TBL_EMPRESAS_FILIAIS", "CD_FILIAL = " & Codigo_Filial, "", "")
+                    Dim Cd_Entidade_Destinatario As String = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "CD_ENTIDADE", "TBL_EMPRESAS_FILIAIS", "CD_FILIAL = " & Codigo_Filial & " AND CD_EMPRESA = " & Codigo_Empresa, "", "")
 
                     Dim Codigo_Item As Long = 0
+                    Dim Numero_Item_XML As Long = 0
                     Dim Codigo_Material As String = ""
                     Dim Produto_Descricao As String = ""
 
@@ -170,6 +171,7 @@ Partial Public Class frm_Importar_NFe_Outras_Notas
                     While Not .EOF
 
                         Codigo_Item = 1
+                        Numero_Item_XML = 0
 
                         'GRAVA ARQUIVO XML NA BIBLIOTECA DE DOCUMENTOS
                         If Codigo_Nota_Cursor > 0 Then
@@ -266,6 +268,7 @@ Partial Public Class frm_Importar_NFe_Outras_Notas
                                     'BUSCA CST DO FORNECEDOR SE FOR DIFERENTE DA FILIAL DESTINATARIO
                                     .MoveFirst()
                                     While Not .EOF
+                                        Numero_Item_XML += 1
                                         Codigo_CME = txt_CME.Text
                                         Descricao_CME = lbl_CME.Text
 
@@ -280,7 +283,7 @@ Partial Public Class frm_Importar_NFe_Outras_Notas
                                         Else
                                             If Not utilizarCodigoInternoImportacaoXML Then
                                                 Codigo_Material = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "CD_MATERIAL", "TBL_MATERIAIS_FORNECEDOR", "CD_MATERIAL_FORNECEDOR = '" & Replace(.Fields("CD_MATERIAL").Value & "", "'", "''") & "' AND CD_FORNECEDOR = " & Cd_Entidade_Fornecedor, "", "")
-                                                If Codigo_Material = "" AndAlso RsItens.Fields("CD_MATERIAL_VINCULADO").Value Then Codigo_Material = RsItens.Fields("CD_MATERIAL_VINCULADO").Value
+                                                If Codigo_Material = "" AndAlso IsNumeric(RsItens.Fields("CD_MATERIAL_VINCULADO").Value) Then Codigo_Material = RsItens.Fields("CD_MATERIAL_VINCULADO").Value
                                             Else
                                                 Codigo_Material = RsItens.Fields("CD_MATERIAL").Value
                                             End If
@@ -378,12 +381,12 @@ Partial Public Class frm_Importar_NFe_Outras_Notas
                                             'GRAVA INFORMAÇÕES DA DECLARACAO DE IMPORTACAO PELO OBJETO TMP_NFE_IMPORTAR_ITENS_DECLARACAO_IMPORTACAO
                                             frm_Principal.st_Status.Text = "Aguarde... Gravando Declaração Importação."
                                             Application.DoEvents()
-                                            CnBanco.Execute("INSERT INTO DBO.TBL_NOTAS_EMITIDAS_ITENS_DECLARACAO_IMPORTACAO(CD_NOTA,      CD_ITEM_NF, CD_ITEM,     CD_USUARIO,             CD_USUARIOAT,       DT_CADASTRO, DT_ATUALIZACAO, NR_DOCUMENTO_DI, DT_REGISTRO_DI, DS_LOCAL_DESEMBARACO, DS_UF_DESEMBARACO, DT_DESEMBARACO, CD_EXPORTADOR, NR_VIA_TRANSPORTE_INTERNACIONAL,  NR_FORMA_IMPORTACAO, VL_ADICIONAL_FRETE_RENOVACAO_MARINHA, CD_ADQUIRENTE_ENCOMENDANTE)" & $"SELECT                                                     {Codigo_Nota_Cursor}, CD_ITEM_NF, CD_ITEM, {Codigo_Usuario}, {Codigo_Usuario}, GETDATE(),   GETDATE(),      NR_DOCUMENTO_DI, DT_REGISTRO_DI, DS_LOCAL_DESEMBARACO, DS_UF_DESEMBARACO, DT_DESEMBARACO, CD_EXPORTADOR, NR_TIPO_TRANSPORTE_INTERNACIONAL, NR_TIPO_INTERMEDIO,  VL_ADIC_FRETE_RENOV_MARINHA,          CD_ADQUIRENTE_ENCOMENDANTE FROM DBO.TMP_NFE_IMPORTAR_ITENS_DECLARACAO_IMPORTACAO WHERE CD_ITEM_NF = {Codigo_Item} AND CD_USUARIO = {Codigo_Usuario}")
+                                            CnBanco.Execute("INSERT INTO DBO.TBL_NOTAS_EMITIDAS_ITENS_DECLARACAO_IMPORTACAO(CD_NOTA,      CD_ITEM_NF, CD_ITEM,     CD_USUARIO,             CD_USUARIOAT,       DT_CADASTRO, DT_ATUALIZACAO, NR_DOCUMENTO_DI, DT_REGISTRO_DI, DS_LOCAL_DESEMBARACO, DS_UF_DESEMBARACO, DT_DESEMBARACO, CD_EXPORTADOR, NR_VIA_TRANSPORTE_INTERNACIONAL,  NR_FORMA_IMPORTACAO, VL_ADICIONAL_FRETE_RENOVACAO_MARINHA, CD_ADQUIRENTE_ENCOMENDANTE)" & $"SELECT                                                     {Codigo_Nota_Cursor}, {Codigo_Item}, CD_ITEM, {Codigo_Usuario}, {Codigo_Usuario}, GETDATE(),   GETDATE(),      NR_DOCUMENTO_DI, DT_REGISTRO_DI, DS_LOCAL_DESEMBARACO, DS_UF_DESEMBARACO, DT_DESEMBARACO, CD_EXPORTADOR, NR_TIPO_TRANSPORTE_INTERNACIONAL, NR_TIPO_INTERMEDIO,  VL_ADIC_FRETE_RENOV_MARINHA,          CD_ADQUIRENTE_ENCOMENDANTE FROM DBO.TMP_NFE_IMPORTAR_ITENS_DECLARACAO_IMPORTACAO WHERE CD_ITEM_NF = {Numero_Item_XML} AND CD_USUARIO = {Codigo_Usuario}")
 
                                             'GRAVA INFORMAÇÕES DA DECLARACAO DE IMPORTACAO PELO OBJETO TMP_NFE_IMPORTAR_ITENS_DECLARACAO_IMPORTACAO_ADICOES
                                             frm_Principal.st_Status.Text = "Aguarde... Gravando Adições Importação."
                                             Application.DoEvents()
-                                            CnBanco.Execute("INSERT INTO DBO.TBL_NOTAS_EMITIDAS_ITENS_DECLARACAO_IMPORTACAO_ADICOES (CD_NOTA,      CD_ITEM_NF, CD_ITEM,     CD_USUARIO,             CD_USUARIOAT,       DT_CADASTRO, DT_ATUALIZACAO, NR_ADICAO, NR_ADICAO_SEQUENCIAL, CD_FABRICANTE)" & $"SELECT                                                              {Codigo_Nota_Cursor}, CD_ITEM_NF, CD_ITEM, {Codigo_Usuario}, {Codigo_Usuario}, GETDATE(),   GETDATE(),      NR_ADICAO, NR_ADICAO_SEQUENCIAL, CD_FABRICANTE FROM DBO.TMP_NFE_IMPORTAR_ITENS_DECLARACAO_IMPORTACAO_ADICOES WHERE CD_ITEM_NF = {Codigo_Item} AND CD_USUARIO = {Codigo_Usuario}")
+                                            CnBanco.Execute("INSERT INTO DBO.TBL_NOTAS_EMITIDAS_ITENS_DECLARACAO_IMPORTACAO_ADICOES (CD_NOTA,      CD_ITEM_NF, CD_ITEM,     CD_USUARIO,             CD_USUARIOAT,       DT_CADASTRO, DT_ATUALIZACAO, NR_ADICAO, NR_ADICAO_SEQUENCIAL, CD_FABRICANTE)" & $"SELECT                                                              {Codigo_Nota_Cursor}, {Codigo_Item}, CD_ITEM, {Codigo_Usuario}, {Codigo_Usuario}, GETDATE(),   GETDATE(),      NR_ADICAO, NR_ADICAO_SEQUENCIAL, CD_FABRICANTE FROM DBO.TMP_NFE_IMPORTAR_ITENS_DECLARACAO_IMPORTACAO_ADICOES WHERE CD_ITEM_NF = {Numero_Item_XML} AND CD_USUARIO = {Codigo_Usuario}")
 
                                             'CALCULAR IMPOSTOS
                                             frm_Principal.st_Status.Text = "Aguarde... Calculando Impostos."

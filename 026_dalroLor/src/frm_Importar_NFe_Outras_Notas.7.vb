@@ -70,7 +70,7 @@ Partial Public Class frm_Importar_NFe_Outras_Notas
             System.Windows.Forms.Application.DoEvents()
 
             Dim Wl_Codigo_Entidade_Filial = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, CStr(Me.Name), "CD_ENTIDADE", "TBL_EMPRESAS_FILIAIS",
-                                                               "CD_FILIAL = " & Codigo_Filial, "", "")
+                                                               "CD_FILIAL = " & Codigo_Filial & " AND CD_EMPRESA = " & Codigo_Empresa, "", "")
 
             Dim Wl_Fornecedor_Entidade_Principal = (Wl_Codigo_Fornecedor = Wl_Codigo_Entidade_Filial) And utilizarCodigoInternoImportacaoXML
 
