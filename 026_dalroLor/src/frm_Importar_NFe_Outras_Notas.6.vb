@@ -27,6 +27,7 @@ Partial Public Class frm_Importar_NFe_Outras_Notas
             ' With no imported instalments for this key, the payment and its instalments are built
             ' by the service instead of from the file.
             If tbImportarParcelas.RecordCount = 0 Then
+                tbImportarParcelas.Close()
                 GerarPagamentoAutomaticamente(nota)
                 Exit Sub
             End If
