@@ -57,7 +57,10 @@ Partial Public Class frm_Importar_NFe_Outras_Notas
 
             Dim Wl_Codigo_Fornecedor As String = ""
 
-            Call Gravar_Fornecedor(Wl_Codigo_Fornecedor)
+            If Not Gravar_Fornecedor(Wl_Codigo_Fornecedor) Then
+                Call Loading_Fim(False)
+                Exit Sub
+            End If
 
             Dim Wl_Codigo_Unidade As String = ""
             Dim Wl_Codigo_Produto As String = ""
@@ -137,11 +140,11 @@ Partial Public Class frm_Importar_NFe_Outras_Notas
                             "CD_MATERIAL = " & dgv_Produtos.Item("CD_MATERIAL", i).Value, "", "")
                         Else
                             Wl_Codigo_Produto = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, CStr(Me.Name), "CD_MATERIAL", "TBL_MATERIAIS",
-                            "DS_MATERIAL = '" & Replace(CStr(dgv_Produtos.Item("DS_MATERIAL", i).Value), "'", "''") & "'", "", "")
+                            "DS_MATERIAL IN ('" & Replace(CStr(dgv_Produtos.Item("DS_MATERIAL", i).Value), "'", "''") & "', '" & Replace(CStr(dgv_Produtos.Item("DS_MATERIAL", i).Value), "'", "") & "')", "", "")
                         End If
                     Else
                         Wl_Codigo_Produto = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, CStr(Me.Name), "CD_MATERIAL", "TBL_MATERIAIS",
-                        "DS_MATERIAL = '" & Replace(CStr(dgv_Produtos.Item("DS_MATERIAL", i).Value), "'", "''") & "'", "", "")
+                        "DS_MATERIAL IN ('" & Replace(CStr(dgv_Produtos.Item("DS_MATERIAL", i).Value), "'", "''") & "', '" & Replace(CStr(dgv_Produtos.Item("DS_MATERIAL", i).Value), "'", "") & "')", "", "")
                     End If
 
                     If IsNumeric(Wl_Codigo_Produto) Then
@@ -154,7 +157,7 @@ Partial Public Class frm_Importar_NFe_Outras_Notas
                         frm_Principal.st_Status.Text = "Aguarde... Buscando Código Último Produto."
                         System.Windows.Forms.Application.DoEvents()
 
-                        If Wl_Fornecedor_Entidade_Principal Then
+                        If Wl_Fornecedor_Entidade_Principal And Not IsNumeric(Wl_Codigo_Produto) Then
                             Wl_Codigo_Produto = Trim(Convert.ToString(dgv_Produtos.Item("CD_MATERIAL", i).Value))
                         Else
                             Wl_Codigo_Produto = Busca_MaxItem("CD_MATERIAL", "TBL_MATERIAIS", "")
