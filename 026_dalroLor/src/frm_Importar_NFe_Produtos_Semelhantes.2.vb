@@ -199,9 +199,11 @@ Partial Public Class frm_Importar_NFe_Produtos_Semelhantes
                         Case vbCancel
                             e.Cancel = True
                         Case vbYes
-                            ' If saving throws, the error is reported and the form still closes,
-                            ' since e.Cancel stays False.
+                            ' If saving fails, the error is reported and the form stays open,
+                            ' since the failed save leaves _alteracoesNaoSalvas set.
+                            e.Cancel = True
                             SalvarAlteracoes()
+                            e.Cancel = _alteracoesNaoSalvas
 
                     End Select
                 End If
