@@ -438,7 +438,7 @@ Partial Public Class frm_Importar_NFe_Produtos_Semelhantes
 
             frm_Nome = String.Format("{0}_Multiplo", Me.Name)
 
-            Centra_Pesquisa(frm_PesqPadrao_Tres_Colunas, "frm_CME")
+            Centra_Pesquisa(frm_PesqPadrao_Tres_Colunas, "frm_Materiais_Unidade")
             _alteracoesNaoSalvas = True
 
         Catch ex As Exception
