@@ -27,8 +27,8 @@ Partial Public Class frm_Importar_NFe_Produtos_Semelhantes
             dgv_NFe.AutoGenerateColumns = False
 
             ' The handler is detached while the grid is rebound, so the intermediate selection
-            ' changes do not run it. Any exception before the AddHandler below jumps to the Catch
-            ' and leaves it detached.
+            ' changes do not run it. Any exception before the AddHandler below jumps to the Catch,
+            ' which attaches it again.
             RemoveHandler dgv_NFe.SelectionChanged, AddressOf OnDgvNFeSelectionChanged
 
             If IsDI Then
@@ -216,6 +216,9 @@ Partial Public Class frm_Importar_NFe_Produtos_Semelhantes
 
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
+            RemoveHandler dgv_NFe.SelectionChanged, AddressOf OnDgvNFeSelectionChanged
+            AddHandler dgv_NFe.SelectionChanged, AddressOf OnDgvNFeSelectionChanged
+            Loading_Fim(False)
             ' The message ends with the method name, e.g. "<error>" CRLF "Natureza do Evento:
             ' CarregarGrid".
             Trata_Erros(String.Format("{0}{1}Natureza do Evento: {2}",
@@ -300,7 +303,7 @@ Partial Public Class frm_Importar_NFe_Produtos_Semelhantes
                             .DS_OBS_PRODUTO = row.Cells("DS_OBS_PRODUTO").Value,
                             .CD_CME = row.Cells("CD_CME").Value,
                             .DS_CME = row.Cells("DS_CME").Value,
-                            .BTN_CME = row.Cells("DS_CME").Value,
+                            .BTN_CME = row.Cells("BTN_CME").Value,
                             .CD_UNIDADE_CONVERSAO = row.Cells("CD_UNIDADE_CONVERSAO").Value,
                             .DS_UNIDADE_CONVERSAO = row.Cells("DS_UNIDADE_CONVERSAO").Value,
                             .BTN_UNIDADE_CONVERSAO = row.Cells("BTN_UNIDADE_CONVERSAO").Value,
@@ -344,7 +347,7 @@ Partial Public Class frm_Importar_NFe_Produtos_Semelhantes
     End Sub
 
     ''' <summary>
-    ''' linha is typed Object, so members such as DS_MATERIAL are resolved at run time. A row
+    ''' linha is typed Object, so members such as DS_MATERIAL_NFE are resolved at run time. A row
     ''' without that member throws, and PesquisaXml's Catch receives the exception.
     ''' </summary>
     Private Function FiltrarGridXml(campo As Integer, metodo As Integer,
@@ -358,13 +361,13 @@ Partial Public Class frm_Importar_NFe_Produtos_Semelhantes
                     ' Metodo 0 is a prefix match against the upper-cased search text. StartsWith
                     ' is case-sensitive, so "cabo" becomes "CABO" and matches "CABO USB" but not
                     ' "Cabo USB".
-                    If linha.DS_MATERIAL.StartsWith(txtXml.Text.ToUpper()) Then
+                    If linha.DS_MATERIAL_NFE.StartsWith(txtXml.Text.ToUpper()) Then
                         resultado.Add(linha)
                     End If
                 Else
-                    ' This adds the row once for every word it contains, so "CABO USB" against a
-                    ' row holding both words returns that row twice and it shows twice in the
-                    ' grid.
+                    ' This adds the row once when it contains any of the words, so "CABO USB"
+                    ' against a row holding both words returns that row a single time and it
+                    ' shows once in the grid.
                     resultado.AddRange(ObterLinhaContendoPalavras(txtXml.Text.ToUpper(), linha, campo))
                 End If
             Case 1
@@ -395,7 +398,7 @@ Partial Public Class frm_Importar_NFe_Produtos_Semelhantes
 
                              Select Case campo
                                  Case 0
-                                     If linha.DS_MATERIAL.Contains(palavra) Then
+                                     If linha.DS_MATERIAL_NFE.Contains(palavra) Then
                                          achou = True
                                      Else
                                          achou = False
@@ -408,7 +411,7 @@ Partial Public Class frm_Importar_NFe_Produtos_Semelhantes
                                      End If
                              End Select
 
-                             If achou Then
+                             If achou AndAlso Not linhas.Contains(linha) Then
                                  linhas.Add(linha)
                              End If
                          End Sub)
@@ -514,12 +517,12 @@ Partial Public Class frm_Importar_NFe_Produtos_Semelhantes
             ' Exceptions raised inside this thread are not caught by the surrounding Try, which
             ' only covers creating and starting it. IsBackground keeps the thread from holding the
             ' process open when the application exits.
+            Dim cd_mercadoria = dgv_NFe.CurrentRow.Cells("CD_MATERIAL_NFE").Value
+            Dim cdNotaGrid As Integer = dgv_Notas.CurrentRow.Cells("CD_NOTA_COMPRA").Value
             Dim threadPesquisaMaterial = New Thread(Sub()
-                                                        Dim cd_mercadoria = dgv_NFe.CurrentRow.Cells("CD_MATERIAL_NFE").Value
                                                         Dim repositorioGenerico = New Repositorio.RepositorioGenerico With {.ConnectionString = My.Settings.MIVORIO}
                                                         Dim lstItensNota As New List(Of Faturamento.ItemNotaCompra)
                                                         Dim lstTodosItens As New List(Of Faturamento.ItemNotaCompra)
-                                                        Dim cdNotaGrid As Integer = dgv_Notas.CurrentRow.Cells("CD_NOTA_COMPRA").Value
                                                         For Each itemNota In lstItensNota
                                                             If itemNota.NotaCompra.CdNotaCompra = cdNotaGrid Then
                                                                 lstTodosItens.Add(itemNota)
@@ -532,6 +535,7 @@ Partial Public Class frm_Importar_NFe_Produtos_Semelhantes
                                                         ' code, item count. Their order must match the
                                                         ' procedure's parameters.
                                                         ds_Estoque = repositorioGenerico.ExecuteDataSet("PEDIDO_PESQUISA_ESTOQUE_ITEM_NF_ENTRADAS", New List(Of Object) From {ativaServico, cd_mercadoria, lstItensNota.Count})
+                                                        Me.Invoke(New MethodInvoker(Sub()
                                                         dgv_Naturezas.DataSource = ds_Estoque.Tables(0)
 
                                                         Dim DT_ESTOQUES As New DataTable
@@ -548,6 +552,7 @@ Partial Public Class frm_Importar_NFe_Produtos_Semelhantes
                                                             dgv_Estoque.DataSource = Nothing
                                                             grb_Estoque.Visible = False
                                                         End If
+                                                        End Sub))
 
                                                         ' The code is taken from the grid as Object and
                                                         ' converted into the Integer list. A non-numeric
@@ -562,6 +567,7 @@ Partial Public Class frm_Importar_NFe_Produtos_Semelhantes
                                                        estoqueFiliais.Materiais.Count > 0 AndAlso
                                                        estoqueFiliais.Materiais.First.Filiais.Count > 0 Then
 
+                                                            Me.Invoke(New MethodInvoker(Sub()
                                                             dgwEstoqueFiliais.Rows.Clear()
                                                             For Each filial As STipo.FilialEstoque In estoqueFiliais.Materiais.First.Filiais
                                                                 dgwEstoqueFiliais.Rows.Add(filial.CodigoFilial,
@@ -569,6 +575,7 @@ Partial Public Class frm_Importar_NFe_Produtos_Semelhantes
                                                                                    filial.Estoque.ToString("n2"),
                                                                                    filial.PrecoCusto.ToString("n4"))
                                                             Next
+                                                            End Sub))
                                                         End If
                                                     End Sub) With {.IsBackground = True}
             threadPesquisaMaterial.Start()
