@@ -117,6 +117,7 @@ Partial Public Class frm_Importar_NFe_Produtos_Semelhantes
   Private Sub SalvarAlteracoes()
 
     Loading_Inicia(False)
+    _alteracoesNaoSalvas = False
 
     If isDI Then
       VincularProdutosDI()
@@ -125,7 +126,6 @@ Partial Public Class frm_Importar_NFe_Produtos_Semelhantes
     End If
 
     Loading_Fim(False)
-    _alteracoesNaoSalvas = False
 
   End Sub
   Private Sub VincularProdutosNFe()
@@ -271,6 +271,7 @@ Partial Public Class frm_Importar_NFe_Produtos_Semelhantes
 
       Next
     Catch ex As Exception
+      _alteracoesNaoSalvas = True
       Call Trata_Erros($"{ex.Message}{vbNewLine}Natureza do Evento: {Reflection.MethodInfo.GetCurrentMethod.Name}", Me.Name, Nothing)
     End Try
   End Sub

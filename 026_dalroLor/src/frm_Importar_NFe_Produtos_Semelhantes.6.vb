@@ -74,6 +74,7 @@ Partial Public Class frm_Importar_NFe_Produtos_Semelhantes
                 End If
             Next
         Catch ex As Exception
+            _alteracoesNaoSalvas = True
             ' Any failure ends the loop, so later rows are not processed.
             Trata_Erros(String.Format("{0}{1}Natureza do Evento: {2}", ex.Message, vbNewLine, System.Reflection.MethodBase.GetCurrentMethod.Name), Me.Name, Nothing)
         End Try
