@@ -157,8 +157,8 @@ Partial Public Class frm_Impostos
                         btn_Excluir.Enabled = 0
                         btn_Cancelar.Enabled = 0
 
-                        Select Case cmb_Tributacao.SelectedIndex
-                            Case 2 AndAlso btn_Salvar.Enabled
+                        Select Case True
+                            Case cmb_Tributacao.SelectedIndex = 2 AndAlso btn_Salvar.Enabled
                                 txt_PrCredito_Simples_Nacional.Enabled = True
                                 lab_PrCredito_Simples_Nacional.Enabled = True
                                 txt_PrCredito_Simples_Nacional_Industria.Enabled = True
