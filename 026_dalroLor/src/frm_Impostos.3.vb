@@ -157,7 +157,7 @@ Partial Public Class frm_Impostos
         Catch ex As Exception
             ' This discards the pending AddNew or edits, so the open recordset does not carry
             ' half-filled values into the next save.
-            TbImpostos.CancelUpdate()
+            If TbImpostos.State <> ObjectStateEnum.adStateClosed Then TbImpostos.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 
         End Try
