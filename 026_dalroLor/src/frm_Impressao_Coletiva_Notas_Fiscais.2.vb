@@ -120,9 +120,11 @@ Partial Public Class frm_Impressao_Coletiva_Notas_Fiscais
 
     ''' <summary>
     ''' The X_Serie_NFSE and X_Serie_NFE flags tested below are the ones left by the last
-    ''' Verifica_Serie_NF call. This method refreshes them only at the end, after the query has run.
+    ''' Verifica_Serie_NF call. This method refreshes them before building the filters, and again at the end.
     ''' </summary>
     Private Sub Carrega_Grid_Notas()
+
+        Dim wCarregando As Boolean = False
 
         Try
 
@@ -144,6 +146,9 @@ Partial Public Class frm_Impressao_Coletiva_Notas_Fiscais
             End If
 
             Call Loading_Inicia(False)
+            wCarregando = True
+
+            Call Verifica_Serie_NF()
 
             Dim wFiltroNfF As String = ""
             Dim wFiltroNfO As String = ""
@@ -388,6 +393,8 @@ Partial Public Class frm_Impressao_Coletiva_Notas_Fiscais
             frm_Principal.st_Status.Text = "Pronto."
 
         Catch ex As Exception
+            If wCarregando Then Call Loading_Fim(False)
+            frm_Principal.st_Status.Text = "Pronto."
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
 
