@@ -55,6 +55,7 @@ Partial Public Class frm_Impressao_Coletiva_Notas_Fiscais
                 ' 1.
                 If Not IsDBNull(dgv_Nota.Rows(i).Cells("X_IMPRIMIR").Value) AndAlso
                     dgv_Nota.Rows(i).Cells("X_IMPRIMIR").Value = 1 AndAlso
+                    Not IsDBNull(dgv_Nota.Rows(i).Cells("CD_STATUS_NFSE").Value) AndAlso
                     dgv_Nota.Rows(i).Cells("CD_STATUS_NFSE").Value = 4 Then
 
                     ' Only the first term opens the parenthesis. It is closed once, after the

@@ -448,7 +448,7 @@ Partial Public Class frm_Impressao_Coletiva_Notas_Fiscais
                         lCountEnvNfe += 1
                         listaLancamentos.Add(dgv_Nota.Rows(i).Cells("CD_LANCAMENTO").Value)
                     ElseIf dgv_Nota.Rows(i).Cells("DS_ESPECIE_NF").Value = "NFSE" Or dgv_Nota.Rows(i).Cells("DS_ESPECIE_NF").Value = "NFS" Then
-                        If dgv_Nota.Rows(i).Cells("CD_STATUS_NFSE").Value = "4" OrElse dgv_Nota.Rows(i).Cells("CD_STATUS_NFE_RETORNO").Value = "103" Then
+                        If (Not IsDBNull(dgv_Nota.Rows(i).Cells("CD_STATUS_NFSE").Value) AndAlso dgv_Nota.Rows(i).Cells("CD_STATUS_NFSE").Value = "4") OrElse dgv_Nota.Rows(i).Cells("CD_STATUS_NFE_RETORNO").Value = "103" Then
                             ' IsNot Nothing does not exclude DBNull. DBNull's ToString is the
                             ' empty string, so the <> "" test also drops rows with a null batch
                             ' number.
