@@ -43,7 +43,7 @@ Partial Public Class frm_Impressao_Coletiva_Notas_Fiscais
                 ' must come first, because AndAlso stops there before the value is compared.
                 If Not IsDBNull(dgv_Nota.Rows(I).Cells("X_IMPRIMIR").Value) AndAlso
                    dgv_Nota.Rows(I).Cells("X_IMPRIMIR").Value = 1 AndAlso
-                   dgv_Nota.Rows(I).Cells("CD_STATUS_NFE_RETORNO").Value = "100" Then
+                   Convert.ToString(dgv_Nota.Rows(I).Cells("CD_STATUS_NFE_RETORNO").Value) = "100" Then
 
                     ' The three parameters are overwritten by each qualifying row, so the values
                     ' passed in are replaced as soon as one row is ticked.
@@ -131,6 +131,7 @@ Partial Public Class frm_Impressao_Coletiva_Notas_Fiscais
 
             Cursor = System.Windows.Forms.Cursors.Default
         Catch ex As Exception
+            Cursor = System.Windows.Forms.Cursors.Default
             Trata_Erros(ex.Message & vbNewLine &
                         "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
