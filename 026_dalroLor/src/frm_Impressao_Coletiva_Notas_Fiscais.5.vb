@@ -68,6 +68,7 @@ Partial Public Class frm_Impressao_Coletiva_Notas_Fiscais
 
                     If X_Nao_Enviar Then
                         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+                        Rst_Config.Close()
                         Exit Sub
                     End If
 
@@ -76,16 +77,19 @@ Partial Public Class frm_Impressao_Coletiva_Notas_Fiscais
                     If IsDBNull(Rst_Config.Fields("DS_ENDERECO_FTP_NFE").Value) Then
                         MsgBox("Endereço FTP para Gravar Arquivos NF-e não está Configurado para a Filial Atual!" & vbNewLine & "Não é Possível Gravar/Disponibilizar o XML NF-e OnLine." & vbNewLine & "Verifique o Cadastro da Filial.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+                        Rst_Config.Close()
                         Exit Sub
                     End If
                     If IsDBNull(Rst_Config.Fields("DS_USUARIO_FTP").Value) Then
                         MsgBox("Usuário FTP para Gravar Arquivos NF-e não está Configurado para a Filial Atual!" & vbNewLine & "Não é Possível Gravar/Disponibilizar o XML NF-e OnLine." & vbNewLine & "Verifique o Cadastro da Filial.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+                        Rst_Config.Close()
                         Exit Sub
                     End If
                     If IsDBNull(Rst_Config.Fields("DS_SENHA_FTP").Value) Then
                         MsgBox("Senha FTP para Gravar Arquivos NF-e não está Configurado para a Filial Atual!" & vbNewLine & "Não é Possível Gravar/Disponibilizar o XML NF-e OnLine." & vbNewLine & "Verifique o Cadastro da Filial.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+                        Rst_Config.Close()
                         Exit Sub
                     End If
 
@@ -151,7 +155,7 @@ Partial Public Class frm_Impressao_Coletiva_Notas_Fiscais
                     Obj_Upload_File.Credentials = New System.Net.NetworkCredential(Ds_Usuario_FTP, Ds_Senha_FTP)
 
                     Dim Array_Bytes() As Byte = System.IO.File.ReadAllBytes(Ds_Path_Completo)
-                    Dim Object_Stream As System.IO.Stream
+                    Dim Object_Stream As System.IO.Stream = Nothing
 
                     ' Only WebException is handled here. Any other exception falls to the outer
                     ' handler, and in both cases the flag update below is skipped.
@@ -173,7 +177,10 @@ Partial Public Class frm_Impressao_Coletiva_Notas_Fiscais
 
                         ' Leaves before the flag update, so the invoice stays unsent and a later
                         ' call will try again.
+                        Rst_Config.Close()
                         Exit Sub
+                    Finally
+                        If Object_Stream IsNot Nothing Then Object_Stream.Dispose()
                     End Try
 
                     frm_Principal.st_Status.Text = "Aguarde... Atualizando Status de Envio XML/NF-e OnLine."
