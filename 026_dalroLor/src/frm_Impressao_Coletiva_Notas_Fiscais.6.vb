@@ -68,8 +68,12 @@ Partial Public Class frm_Impressao_Coletiva_Notas_Fiscais
 
             Call Procedures.Centra_Pesquisa(frm_PesqEntidades, "frm_Clientes", False, False)
 
-            ' The limit text is appended to whatever the label holds when the search form returns.
-            lbl_Entidade.Text = lbl_Entidade.Text + Funcoes.Get_Limite_Credito_Extenso(txt_Entidade.Text)
+            ' The limit text is appended to whatever the label holds when the search form returns,
+            ' unless the label already ends with it.
+            Dim Limite_Extenso As String = Funcoes.Get_Limite_Credito_Extenso(txt_Entidade.Text)
+            If Not lbl_Entidade.Text.EndsWith(Limite_Extenso) Then
+                lbl_Entidade.Text = lbl_Entidade.Text + Limite_Extenso
+            End If
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
@@ -134,7 +138,7 @@ Partial Public Class frm_Impressao_Coletiva_Notas_Fiscais
                     Exit Sub
                 Else
                     'verificando se a Data de Emissão Final é maior que a inicial
-                    If CDate(txt_DtEmissao_Final.Text) < CDate(txt_DtEmissao_Inicial.Text) Then
+                    If IsDate(txt_DtEmissao_Inicial.Text) AndAlso CDate(txt_DtEmissao_Final.Text) < CDate(txt_DtEmissao_Inicial.Text) Then
                         Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_DtEmissao_Final, "A Data de Emissão Final deve ser Maior que a Data de Emissão Inicial.", ErrorIconAlignment.MiddleLeft)
                     Else
                         Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_DtEmissao_Inicial, "", ErrorIconAlignment.MiddleLeft)
