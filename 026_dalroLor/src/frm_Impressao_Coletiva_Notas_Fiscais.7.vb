@@ -369,8 +369,9 @@ Partial Public Class frm_Impressao_Coletiva_Notas_Fiscais
                     Sql = "SELECT CD_ENTIDADE, DS_ENTIDADE FROM DBO.TBL_ENTIDADES WHERE CD_ENTIDADE = " & txt_Vendedor.Text & " AND X_VENDEDOR = 1 AND " &
                           "(DS_FILIAIS_ACESSO IS NULL OR " &
                           "DS_FILIAIS_ACESSO = '" & Variaveis.Codigo_Filial & "' OR " &
-                          "DS_FILIAIS_ACESSO LIKE '%;" & Variaveis.Codigo_Filial & "%' OR " &
-                          "DS_FILIAIS_ACESSO LIKE '%" & Variaveis.Codigo_Filial & ";%')" &
+                          "DS_FILIAIS_ACESSO LIKE '%;" & Variaveis.Codigo_Filial & "' OR " &
+                          "DS_FILIAIS_ACESSO LIKE '%;" & Variaveis.Codigo_Filial & ";%' OR " &
+                          "DS_FILIAIS_ACESSO LIKE '" & Variaveis.Codigo_Filial & ";%')" &
                           Funcoes.Get_Filtro_Entidade_Filial(Me)
 
                     Procedures.Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, Rst, Sql)
