@@ -10,6 +10,8 @@ Public Class frm_Insercao_Lotes
 
     Public Event InsercaoQuantidadesLoteFinalizada()
 
+    Private GravacaoFalhou As Boolean
+
     Private Sub frm_Conferencias_Produtos_Quantidades_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
 
         ' e.Shift = 0 is true only when Shift is not held.
@@ -76,11 +78,12 @@ Public Class frm_Insercao_Lotes
 
     Private Sub dgv_Pesquisa_CellEndEdit(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgv_Pesquisa.CellEndEdit
 
-        ' The informed total is refreshed only when the edited lot passes the stock check. A
-        ' rejected value stays in the cell.
-        If ValidarQuantidadeInformadaLote() Then
-            Call CarregarQuantidadeInformada()
+        ' The informed total is refreshed after the edited lot is checked against its stock. A
+        ' rejected value is reset to zero.
+        If Not ValidarQuantidadeInformadaLote() Then
+            Me.dgv_Pesquisa.CurrentRow.Cells("NR_QUANTIDADE").Value = 0
         End If
+        Call CarregarQuantidadeInformada()
 
     End Sub
 
@@ -166,6 +169,7 @@ Public Class frm_Insercao_Lotes
 
                 ' If frm_Chamou names neither caller form, nothing is saved, but the event is
                 ' still raised and the form closes.
+                GravacaoFalhou = False
                 If Variaveis.frm_Chamou.Equals("frm_Ordem_Producao_Controle_Lotes") Then
                     Call GerarLotesOrdemProducao()
                 ElseIf Variaveis.frm_Chamou.Equals("frm_Compras_Solicitacao_Transferencias_Controle_Lotes") Then
@@ -173,10 +177,12 @@ Public Class frm_Insercao_Lotes
                 End If
 
                 ' The event is raised only after the totals match and the rows are written. Both
-                ' save methods catch their own errors, so it is also raised when a statement there
-                ' failed.
-                RaiseEvent InsercaoQuantidadesLoteFinalizada()
-                Me.Close()
+                ' save methods catch their own errors and set GravacaoFalhou, so it is not raised
+                ' and the form stays open when a statement there failed.
+                If Not GravacaoFalhou Then
+                    RaiseEvent InsercaoQuantidadesLoteFinalizada()
+                    Me.Close()
+                End If
 
             Else
                 MsgBox("Quantidade Informada Diferente da Quantidade Total.", MsgBoxStyle.Exclamation)
@@ -271,10 +277,10 @@ Public Class frm_Insercao_Lotes
             ' untouched.
             If QuantidadeInserida > 0 Then
                 ' QuantidadeItem comes from the caller's current row only, while the total label
-                ' sums every caller row with the same item and material. A full match deletes the
-                ' caller's CD_ID row; otherwise that row keeps the remainder. For example, 10
-                ' minus 4 leaves 6.
-                If QuantidadeItem - QuantidadeInserida = 0 Then
+                ' sums every caller row with the same item and material. A full or larger
+                ' allocation deletes the caller's CD_ID row; otherwise that row keeps the
+                ' remainder. For example, 10 minus 4 leaves 6.
+                If QuantidadeItem - QuantidadeInserida <= 0 Then
                     ConexaoBd.CnBanco.Execute(String.Format("DELETE FROM TMP_ORDEM_PRODUCAO_CONTROLE_LOTES WHERE CD_USUARIO = {0} AND CD_ID = {1}", Variaveis.Codigo_Usuario, frm_Ordem_Producao_Controle_Lotes.dgv_Produtos_Consumir.CurrentRow.Cells("CD_ID").Value))
                 Else
                     ConexaoBd.CnBanco.Execute(String.Format("UPDATE TMP_ORDEM_PRODUCAO_CONTROLE_LOTES SET NR_QUANTIDADE = {0} WHERE CD_USUARIO = {1} AND CD_ID = {2}", (QuantidadeItem - QuantidadeInserida).ToString.Replace(",", "."), Variaveis.Codigo_Usuario, frm_Ordem_Producao_Controle_Lotes.dgv_Produtos_Consumir.CurrentRow.Cells("CD_ID").Value))
@@ -282,6 +288,7 @@ Public Class frm_Insercao_Lotes
             End If
 
         Catch Ex As Exception
+            GravacaoFalhou = True
             Call Trata_Erros(String.Format("{0}{1}Natureza do Evento: {2}", Ex.Message, vbNewLine, System.Reflection.MethodBase.GetCurrentMethod.Name), Me.Name, Nothing)
         End Try
 
@@ -337,6 +344,7 @@ Public Class frm_Insercao_Lotes
             Next
 
         Catch Ex As Exception
+            GravacaoFalhou = True
             Call Trata_Erros(String.Format("{0}{1}Natureza do Evento: {2}", Ex.Message, vbNewLine, System.Reflection.MethodBase.GetCurrentMethod.Name), Me.Name, Nothing)
         End Try
 
@@ -435,6 +443,10 @@ Public Class frm_Insercao_Lotes
     End Sub
 
     Private Function ValidarQuantidadeInformadaLote() As Boolean
+
+        If IsDBNull(Me.dgv_Pesquisa.CurrentRow.Cells("NR_QUANTIDADE").Value) Then
+            Me.dgv_Pesquisa.CurrentRow.Cells("NR_QUANTIDADE").Value = 0
+        End If
 
         Dim QuantidadeLote As Double = Me.dgv_Pesquisa.CurrentRow.Cells("NR_ESTOQUE").Value
         Dim QuantidadeInformada As Double = Me.dgv_Pesquisa.CurrentRow.Cells("NR_QUANTIDADE").Value
