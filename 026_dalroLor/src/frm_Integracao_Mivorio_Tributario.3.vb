@@ -55,8 +55,8 @@ Partial Public Class frm_Integracao_Mivorio_Tributario
     ''' returned.
     ''' </summary>
     Private Sub Gerar_Arquivo_Lancamentos_Contabeis_Lancamentos_Diarios()
+        Dim rst_Query As Recordset = Nothing
         Try
-            Dim rst_Query As Recordset
             Dim Tabela_Dados As String
             Dim strSql As String
 
@@ -124,7 +124,7 @@ Partial Public Class frm_Integracao_Mivorio_Tributario
                         txt_Processados.Text = "Registro: " & Nr_Registro_Atual & "/" & Nr_Registro & vbNewLine & "Data Movto " & .Fields("DtLancamento").Value
                         Application.DoEvents()
 
-                        Mivorio_Tributario.LctoCtb_Lancamentos_Diarios(CInt(.Fields("DtLancamento").Value), False)
+                        Mivorio_Tributario.LctoCtb_Lancamentos_Diarios(CInt(.Fields("IdLancamento").Value), False)
 
                         ProgressBar.Value += 1
                         Nr_Registro_Atual += 1
@@ -138,24 +138,25 @@ Partial Public Class frm_Integracao_Mivorio_Tributario
                     Dim intRet As MsgBoxResult = MsgBox("Nenhum dado foi encontrado com os parametros informados!", vbExclamation, My.Application.Info.Title)
                 End If
 
-                ' If an exception is raised inside the loop, this Close is skipped and the rows
-                ' already handled stay handled.
+                ' If an exception is raised inside the loop, this Close is skipped, the Catch
+                ' closes the recordset and the rows already handled stay handled.
                 .Close()
             End With
 
             rst_Query = Nothing
         Catch ex As Exception
+            If rst_Query IsNot Nothing AndAlso rst_Query.State <> ObjectStateEnum.adStateClosed Then rst_Query.Close()
             Call Trata_Erros(ex.Message & vbNewLine & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
     End Sub
 
     ''' <summary>
-    ''' Same flow as the daily load, but the filter, the progress text and the per-row call use
-    ''' IdLancamento.
+    ''' Same flow as the daily load, but the filter and the progress text use IdLancamento, and
+    ''' each row goes to the transfer call.
     ''' </summary>
     Private Sub Gerar_Arquivo_Lancamentos_Contabeis_Lancamentos_Transferencias()
+        Dim rst_Query As Recordset = Nothing
         Try
-            Dim rst_Query As Recordset
             Dim Tabela_Dados As String
             Dim strSql As String
 
@@ -225,6 +226,7 @@ Partial Public Class frm_Integracao_Mivorio_Tributario
 
             rst_Query = Nothing
         Catch ex As Exception
+            If rst_Query IsNot Nothing AndAlso rst_Query.State <> ObjectStateEnum.adStateClosed Then rst_Query.Close()
             Call Trata_Erros(ex.Message & vbNewLine & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
     End Sub
