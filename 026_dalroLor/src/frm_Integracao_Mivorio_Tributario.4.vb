@@ -186,8 +186,8 @@ Partial Public Class frm_Integracao_Mivorio_Tributario
     ''' caption, txt_Processados and the ProgressBar.
     ''' </summary>
     Private Sub Gerar_Arquivo_Saidas_Vendas()
+        Dim Rs_Sel As ADODB.Recordset = Nothing
         Try
-            Dim Rs_Sel As ADODB.Recordset
             Dim CmdSQL_Aux1 As String
             Dim CmdSQL As String
 
@@ -213,7 +213,7 @@ Partial Public Class frm_Integracao_Mivorio_Tributario
             ' Both dates go into the SQL as quoted MM/dd/yyyy text, whatever the machine's
             ' regional settings. BETWEEN includes both ends, so entries dated on the final date
             ' are read.
-            CmdSQL = CmdSQL & "   AND TB32_LCTOFISSAI.DT_DOCUMENTO BETWEEN '" & Format(CDate(txt_DtInicial.Text), "MM/dd/yyyy") & "'   AND '" & Format(CDate(txt_DtFinal.Text), "MM/dd/yyyy") & "'"
+            CmdSQL = CmdSQL & "   AND TB32_LCTOFISSAI.DT_DOCUMENTO BETWEEN '" & Format(CDate(txt_DtInicial.Text), "MM\/dd\/yyyy") & "'   AND '" & Format(CDate(txt_DtFinal.Text), "MM\/dd\/yyyy") & "'"
 
             ' The series filter is added only for a numeric series. An empty or non-numeric series
             ' reads every series.
@@ -279,6 +279,7 @@ Partial Public Class frm_Integracao_Mivorio_Tributario
             End With
             Rs_Sel = Nothing
         Catch Excecao As Exception
+            If Rs_Sel IsNot Nothing AndAlso Rs_Sel.State = ObjectStateEnum.adStateOpen Then Rs_Sel.Close()
             Call Trata_Erros(Excecao.Message & " - " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name)
         End Try
     End Sub
