@@ -5,6 +5,7 @@ Partial Public Class frm_Integracao_Mivorio_Tributario
     Inherits System.Windows.Forms.Form
 
     Private Sub Gerar_Arquivo_Saidas_Outras()
+        Dim Rstm_Tabela As ADODB.Recordset = Nothing
         Try
             ' Confirmation comes before validation, so answering No leaves the fields and their
             ' error marks untouched.
@@ -38,7 +39,6 @@ Partial Public Class frm_Integracao_Mivorio_Tributario
                 SQL += "   AND (LCTOFISORNOTA.DS_SERIE_NOTA_FISCAL = " & txt_SerieNF.Text & ")" & vbCrLf
             End If
 
-            Dim Rstm_Tabela As ADODB.Recordset
 
             Rstm_Tabela = New ADODB.Recordset
             With Rstm_Tabela
@@ -106,6 +106,8 @@ Partial Public Class frm_Integracao_Mivorio_Tributario
         Catch Ex As Exception
             ' The method name is added so the report shows which export failed.
             Call Trata_Erros(Ex.Message & vbCrLf & "Erro na procedure: " & MethodBase.GetCurrentMethod.Name, Me.Name)
+        Finally
+            If Rstm_Tabela IsNot Nothing AndAlso (Rstm_Tabela.State And ObjectStateEnum.adStateOpen) = ObjectStateEnum.adStateOpen Then Rstm_Tabela.Close()
         End Try
     End Sub
 
@@ -114,6 +116,7 @@ Partial Public Class frm_Integracao_Mivorio_Tributario
     ''' LctoFisSai_Outras_Notas_Entradas.
     ''' </summary>
     Private Sub Gerar_Arquivo_Entrada_Outras()
+        Dim Rstm_Tabela As ADODB.Recordset = Nothing
         Try
             If MsgBox("Deseja Gerar Arquivo Integrado ?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.No Then Exit Sub
 
@@ -138,7 +141,6 @@ Partial Public Class frm_Integracao_Mivorio_Tributario
                 SQL += "   AND (LCTOFISENTNOTA.DS_SERIE_NOTA_FISCAL = " & txt_SerieNF.Text & ")" & vbCrLf
             End If
 
-            Dim Rstm_Tabela As ADODB.Recordset
 
             Rstm_Tabela = New ADODB.Recordset
             With Rstm_Tabela
@@ -194,6 +196,8 @@ Partial Public Class frm_Integracao_Mivorio_Tributario
 
         Catch Ex As Exception
             Call Trata_Erros(Ex.Message & vbCrLf & "Erro na procedure: " & MethodBase.GetCurrentMethod.Name, Me.Name)
+        Finally
+            If Rstm_Tabela IsNot Nothing AndAlso (Rstm_Tabela.State And ObjectStateEnum.adStateOpen) = ObjectStateEnum.adStateOpen Then Rstm_Tabela.Close()
         End Try
     End Sub
 

@@ -8,6 +8,7 @@ Partial Public Class frm_Integracao_Mivorio_Tributario
     ''' branch, company and date range by its SEQ_ENTRADA, in entry-date order.
     ''' </summary>
     Private Sub Gerar_Arquivo_Entradas_Compras()
+        Dim Rst As ADODB.Recordset = Nothing
         Try
             ' Confirmation comes before validation, so answering No leaves the error markers
             ' untouched.
@@ -44,7 +45,7 @@ Partial Public Class frm_Integracao_Mivorio_Tributario
             WHC = WHC & "FILIAL = " & txt_Filial.Text & " AND EMPRESA_PRINCIPAL = " & txt_Empresa.Text & ""
             WHC = WHC & " AND DATA_ENTRADA >= " & Format(CDate(txt_DtInicial.Text), "@") & " AND DATA_ENTRADA <= " & Format(CDate(txt_DtFinal.Text), "@") & ""
 
-            Dim Rst As New ADODB.Recordset
+            Rst = New ADODB.Recordset
             With Rst
                 .ActiveConnection = CnBanco
                 ' A client-side cursor makes RecordCount the real row count, which the empty check
@@ -92,6 +93,7 @@ Partial Public Class frm_Integracao_Mivorio_Tributario
         Catch ex As Exception
             ' An exception on any record ends the loop, and the rest of the records are not sent;
             ' the message carries the method name.
+            If Rst IsNot Nothing AndAlso Rst.State <> ObjectStateEnum.adStateClosed Then Rst.Close()
             Call Trata_Erros(ex.Message & " - " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
     End Sub
@@ -101,6 +103,7 @@ Partial Public Class frm_Integracao_Mivorio_Tributario
     ''' branch fields do not narrow this selection.
     ''' </summary>
     Private Sub Gerar_Arquivo_Pessoa_Conta_Ctb_Cliente()
+        Dim Rst As ADODB.Recordset = Nothing
         Try
             If MsgBox("Confirma Geração do Arquivo de Clientes?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.No Then
                 Exit Sub
@@ -131,7 +134,7 @@ Partial Public Class frm_Integracao_Mivorio_Tributario
             ' Here WHC holds a table name, not a WHERE clause.
             Dim WHC As String = "X04_CLIENTE"
 
-            Dim Rst As New ADODB.Recordset
+            Rst = New ADODB.Recordset
             With Rst
                 .ActiveConnection = CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
@@ -171,6 +174,7 @@ Partial Public Class frm_Integracao_Mivorio_Tributario
             End With
 
         Catch ex As Exception
+            If Rst IsNot Nothing AndAlso Rst.State <> ObjectStateEnum.adStateClosed Then Rst.Close()
             Call Trata_Erros(ex.Message & " - " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
     End Sub
@@ -180,6 +184,7 @@ Partial Public Class frm_Integracao_Mivorio_Tributario
     ''' table and the second argument.
     ''' </summary>
     Private Sub Gerar_Arquivo_Pessoa_Conta_Ctb_Fornecedor()
+        Dim Rst As ADODB.Recordset = Nothing
         Try
             If MsgBox("Confirma Geração do Arquivo de Clientes?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.No Then
                 Exit Sub
@@ -210,7 +215,7 @@ Partial Public Class frm_Integracao_Mivorio_Tributario
             ' Table name only; no filter is applied to this selection.
             Dim WHC As String = "X04_FORNECEDOR"
 
-            Dim Rst As New ADODB.Recordset
+            Rst = New ADODB.Recordset
             With Rst
                 .ActiveConnection = CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
@@ -249,6 +254,7 @@ Partial Public Class frm_Integracao_Mivorio_Tributario
             End With
 
         Catch ex As Exception
+            If Rst IsNot Nothing AndAlso Rst.State <> ObjectStateEnum.adStateClosed Then Rst.Close()
             Call Trata_Erros(ex.Message & " - " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
     End Sub
