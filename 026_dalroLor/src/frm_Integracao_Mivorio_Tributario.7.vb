@@ -60,8 +60,8 @@ Partial Public Class frm_Integracao_Mivorio_Tributario
 
             Exclui_Tabela = CnBanco.Execute("INSERT INTO " & Codigo_Usuario & ".TMP_LCTOCONTABIL " & _
                                             "SELECT * FROM LANCAMENTOSCONTABEIS WHERE " & _
-                                            "DATALCTO  >= " & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & " And " & _
-                                            "DATALCTO  <= " & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & " And " & _
+                                            "DATALCTO  >= '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "' And " & _
+                                            "DATALCTO  <= '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "' And " & _
                                             "FILIAL     = " & txt_Filial.Text & " And " & _
                                             "EMPRESA    = " & txt_Empresa.Text & " ")
 
@@ -139,6 +139,8 @@ Partial Public Class frm_Integracao_Mivorio_Tributario
             Recordset_Aux001 = Nothing
 
         Catch exception As Exception
+
+            If Recordset_Aux001 IsNot Nothing AndAlso Recordset_Aux001.State = ADODB.ObjectStateEnum.adStateOpen Then Recordset_Aux001.Close()
 
             Call Trata_Erros(exception.Message & " - " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
 
