@@ -17,8 +17,8 @@ Partial Public Class frm_Integracao_Mivorio_Tributario
                 Exit Sub
             End If
 
-            If Not IsDate(txt_DtFinal.Text) Then
-                Provider_Erro(frm_Principal.ErrorProvider, txt_DtFinal, "Obrigatório preenchimento do Campo Dt. Final!")
+            If Not IsDate(txt_DtInicial.Text) Then
+                Provider_Erro(frm_Principal.ErrorProvider, txt_DtInicial, "Obrigatório preenchimento do Campo Dt. Inicial!")
             End If
 
             If Not IsDate(txt_DtFinal.Text) Then
@@ -49,12 +49,10 @@ Partial Public Class frm_Integracao_Mivorio_Tributario
                 Exit Sub
             End If
 
-            Ds_Arquivo = "SELECT NR_DOCUMENTO_ESTOQUE"
-            Ds_Arquivo = Ds_Arquivo & " from VW_NFE_SAIDA WHERE CD_FILIAL=" & txt_Filial.Text & " AND CD_EMPRESA=" & txt_Empresa.Text & ""
+            Ds_Arquivo = " from VW_NFE_SAIDA WHERE CD_FILIAL=" & txt_Filial.Text & " AND CD_EMPRESA=" & txt_Empresa.Text & ""
             ' Dates are written as yyyy/MM/dd, so the literal does not depend on the culture CDate
-            ' parsed with. BETWEEN includes both ends. The start date is not checked above, so an
-            ' invalid one throws here and is handled in the Catch.
-            Ds_Arquivo = Ds_Arquivo & " AND DT_EMISSAO_NF BETWEEN '" & Format(CDate(txt_DtInicial.Text), "yyyy/MM/dd") & "' AND '" & Format(CDate(txt_DtFinal.Text), "yyyy/MM/dd") & "'"
+            ' parsed with. BETWEEN includes both ends. Both dates are checked above.
+            Ds_Arquivo = Ds_Arquivo & " AND DT_EMISSAO_NF BETWEEN '" & Format(CDate(txt_DtInicial.Text), "yyyy\/MM\/dd") & "' AND '" & Format(CDate(txt_DtFinal.Text), "yyyy\/MM\/dd") & "'"
 
             ' The document range applies only when the final number is numeric. The initial number
             ' has single quotes doubled.
@@ -74,7 +72,7 @@ Partial Public Class frm_Integracao_Mivorio_Tributario
                 ' The first option keeps series 999 only. The other keeps series below 900. Rows
                 ' are processed from the highest value down.
                 If cmb_Agrupar_Saidas_Cupom_Fiscal.SelectedIndex = 0 Then
-                    Mensagem = "SELECT DISTINCT(CD_ENTIDADE) " & Ds_Arquivo & " AND MODELO_DOCTO_FISCAL='2D' AND SERIE=999 ORDER BY 1 DESC"
+                    Mensagem = "SELECT DISTINCT(NR_DOCUMENTO_ESTOQUE) " & Ds_Arquivo & " AND MODELO_DOCTO_FISCAL='2D' AND SERIE=999 ORDER BY 1 DESC"
                 Else
                     Mensagem = "SELECT DISTINCT(CD_ENTIDADE) " & Ds_Arquivo & " AND MODELO_DOCTO_FISCAL='2D' AND SERIE<900 ORDER BY 1 DESC"
                 End If
@@ -101,6 +99,7 @@ Partial Public Class frm_Integracao_Mivorio_Tributario
 
                     .MoveFirst()
 
+                    Try
                     Do While Not .EOF
 
                         ' Computed before the row is posted. For example, row 3 of 8 shows 37.50%.
@@ -131,6 +130,10 @@ Partial Public Class frm_Integracao_Mivorio_Tributario
 
                         .MoveNext()
                     Loop
+                    Catch
+                        .Close()
+                        Throw
+                    End Try
 
 
                     Dim SenalMsg As MsgBoxResult = MsgBox(Integracao_OK, MsgBoxStyle.Information, My.Application.Info.Title)
@@ -166,8 +169,8 @@ Partial Public Class frm_Integracao_Mivorio_Tributario
                 Exit Sub
             End If
 
-            If Not IsDate(txt_DtFinal.Text) Then
-                Provider_Erro(frm_Principal.ErrorProvider, txt_DtFinal, "Obrigatório preenchimento do Campo Dt. Final!")
+            If Not IsDate(txt_DtInicial.Text) Then
+                Provider_Erro(frm_Principal.ErrorProvider, txt_DtInicial, "Obrigatório preenchimento do Campo Dt. Inicial!")
             End If
 
             If Not IsDate(txt_DtFinal.Text) Then
@@ -190,7 +193,7 @@ Partial Public Class frm_Integracao_Mivorio_Tributario
 
             Ds_Arquivo = "SELECT DISTINCT(NR_DOCUMENTO_ESTOQUE)"
             Ds_Arquivo = Ds_Arquivo & " from VW_NFE_SAIDA WHERE CD_FILIAL=" & txt_Filial.Text & " AND CD_EMPRESA=" & txt_Empresa.Text & ""
-            Ds_Arquivo = Ds_Arquivo & " AND DT_EMISSAO_NF BETWEEN '" & Format(CDate(txt_DtInicial.Text), "yyyy/MM/dd") & "' AND '" & Format(CDate(txt_DtFinal.Text), "yyyy/MM/dd") & "'"
+            Ds_Arquivo = Ds_Arquivo & " AND DT_EMISSAO_NF BETWEEN '" & Format(CDate(txt_DtInicial.Text), "yyyy\/MM\/dd") & "' AND '" & Format(CDate(txt_DtFinal.Text), "yyyy\/MM\/dd") & "'"
 
             Rst_Mivorio = New ADODB.Recordset
 
@@ -198,7 +201,7 @@ Partial Public Class frm_Integracao_Mivorio_Tributario
                 .ActiveConnection = cnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
-                Mensagem = "SELECT DISTINCT(NR_DOCUMENTO_ESTOQUE) " & Ds_Arquivo & " AND MODELO_DOCTO_FISCAL='2B'"
+                Mensagem = Ds_Arquivo & " AND MODELO_DOCTO_FISCAL='2B'"
 
                 .Open(Mensagem, , 2, 1)
                 Mensagem = ""
@@ -217,6 +220,7 @@ Partial Public Class frm_Integracao_Mivorio_Tributario
 
                     .MoveFirst()
 
+                    Try
                     Do While Not .EOF
 
                         Me.Text = Variaveis.Tela_Cliente & " - (" & (Format(Nr_Registro_Atual / Nr_Registro * 100, "0.00")) & "%)"
@@ -234,6 +238,10 @@ Partial Public Class frm_Integracao_Mivorio_Tributario
 
                         .MoveNext()
                     Loop
+                    Catch
+                        .Close()
+                        Throw
+                    End Try
 
                     MsgBox(Integracao_OK, MsgBoxStyle.Information, My.Application.Info.Title)
 
