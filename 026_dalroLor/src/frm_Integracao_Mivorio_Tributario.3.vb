@@ -326,8 +326,8 @@ Partial Public Class frm_Integracao_Mivorio_Tributario
                         e.Cancel = True
                         Exit Sub
                     Else
-                        If Not IsDate(txt_DtFinal.Text) Then
-                            txt_DtFinal.Text = txt_DtFinal.Text
+                        If Not IsDate(txt_DtInicial.Text) Then
+                            txt_DtInicial.Text = txt_DtFinal.Text
                         End If
                     End If
                 Else

@@ -105,9 +105,9 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
 
             ' Daily entries are read from vi_caixa_transferencia_filial, ordered by date and then
             ' entry number, so they are generated in chronological order.
-            vSQL = "SELECT nr_lancamento FROM vi_caixa_transferencia_filial "
+            vSQL = "FROM vi_caixa_transferencia_filial "
             vSQL = vSQL & "WHERE id_empresa = " & txt_Empresa.Text & " "
-            vSQL = vSQL & "AND dt_lancamento >= " & Format(CDate(txt_DtInicial.Text), "dd/mm/yyyy") & " AND dt_lancamento <= " & Format(CDate(txt_DtFinal.Text), "dd/mm/yyyy") & " ORDER BY dt_lancamento, nr_lancamento "
+            vSQL = vSQL & "AND dt_lancamento >= '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "' AND dt_lancamento <= '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "' ORDER BY dt_lancamento, nr_lancamento "
 
             rs_Dados = New ADODB.Recordset
             rsDados = rs_Dados
@@ -175,6 +175,7 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
             rsDados = Nothing
 
         Catch ex As Exception
+            If rsDados IsNot Nothing AndAlso (rsDados.State And ObjectStateEnum.adStateOpen) <> 0 Then rsDados.Close()
             Call Trata_Erros(ex.Message & Chr(13) & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
 
@@ -220,9 +221,9 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
 
             ' Transfers are read from the _entradas view with the same filter and ordering as the
             ' daily routine.
-            vSQL = "SELECT nr_lancamento FROM vi_caixa_transferencia_filial_entradas "
+            vSQL = "FROM vi_caixa_transferencia_filial_entradas "
             vSQL = vSQL & "WHERE id_empresa = " & txt_Empresa.Text & " "
-            vSQL = vSQL & "AND dt_lancamento >= " & Format(CDate(txt_DtInicial.Text), "dd/mm/yyyy") & " AND dt_lancamento <= " & Format(CDate(txt_DtFinal.Text), "dd/mm/yyyy") & " ORDER BY dt_lancamento, nr_lancamento "
+            vSQL = vSQL & "AND dt_lancamento >= '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "' AND dt_lancamento <= '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "' ORDER BY dt_lancamento, nr_lancamento "
 
             rs_Dados = New ADODB.Recordset
             rsDados = rs_Dados
@@ -275,6 +276,7 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
             rsDados = Nothing
 
         Catch ex As Exception
+            If rsDados IsNot Nothing AndAlso (rsDados.State And ObjectStateEnum.adStateOpen) <> 0 Then rsDados.Close()
             Call Trata_Erros(ex.Message & Chr(13) & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
 
@@ -372,8 +374,8 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
                         e.Cancel = True
                         Exit Sub
                     End If
-                    If IsDate(txt_DtFinal.Text) = False Then
-                        txt_DtFinal.Text = txt_DtFinal.Text
+                    If IsDate(txt_DtInicial.Text) = False Then
+                        txt_DtInicial.Text = txt_DtFinal.Text
                     End If
                 Else
                     txt_DtFinal.Text = ""
