@@ -264,8 +264,8 @@ Saida_:
                 Adiciona_Parametro(Cmd, txt_Empresa.Text)
                 ' Dates are typed per the current culture but sent month-first. For example, day 5
                 ' of month 3 becomes "03/05/…". BETWEEN includes both end dates.
-                Adiciona_Parametro(Cmd, Format(CDate(txt_DtInicial.Text), "MM/dd/yyyy"))
-                Adiciona_Parametro(Cmd, Format(CDate(txt_DtFinal.Text), "MM/dd/yyyy"))
+                Adiciona_Parametro(Cmd, Format(CDate(txt_DtInicial.Text), "MM\/dd\/yyyy"))
+                Adiciona_Parametro(Cmd, Format(CDate(txt_DtFinal.Text), "MM\/dd\/yyyy"))
                 If IsNumeric(txt_SerieNF.Text) Then Adiciona_Parametro(Cmd, txt_SerieNF.Text)
                 .Open(Cmd, , CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockReadOnly)
                 SQL = ""
@@ -319,6 +319,8 @@ Saida_:
 
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & Reflection.MethodBase.GetCurrentMethod.Name, Me.Name)
+        Finally
+            If Rst IsNot Nothing AndAlso Rst.State = ObjectStateEnum.adStateOpen Then Rst.Close()
         End Try
     End Sub
 
