@@ -22,6 +22,7 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
     ''' </summary>
     Private Sub Gerar_Arquivo_Saidas_Outras()
 
+        Dim Rs_Arquivo As Recordset = Nothing
 
         Try
 
@@ -61,7 +62,6 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
 
 
             Dim vSql As String
-            Dim Rs_Arquivo As Recordset
 
             '*********************************************************************************
 
@@ -70,7 +70,7 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
             ' Dates are written as MM/dd/yyyy and read back with style 101, so the server's
             ' language setting cannot swap day and month. Both bounds are inclusive and carry no
             ' time of day.
-            vSql = vSql & "AND DTEMISSA BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "MM/dd/yyyy") & "', 101) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "MM/dd/yyyy") & "', 101) "
+            vSql = vSql & "AND DTEMISSA BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "MM\/dd\/yyyy") & "', 101) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "MM\/dd\/yyyy") & "', 101) "
 
 
             ' A blank or non-numeric series adds no filter, so every series is included.
@@ -148,6 +148,7 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
         Catch ex As Exception
             ' Any exception stops the run at the current document. Documents already handled are
             ' not rolled back here, and the message names the method that failed.
+            If Rs_Arquivo IsNot Nothing AndAlso Rs_Arquivo.State <> ObjectStateEnum.adStateClosed Then Rs_Arquivo.Close()
             Call Trata_Erros(ex.Message & vbNewLine & Reflection.MethodInfo.GetCurrentMethod.Name(), Me.Name)
         End Try
 
@@ -157,6 +158,8 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
     ''' Same flow as the outgoing generator, but for EMFI rows in the ENTRADA_OUTRAS_NOTAS group.
     ''' </summary>
     Private Sub Gerar_Arquivo_Entrada_Outras()
+
+        Dim Rs_Arquivo As Recordset = Nothing
 
         Try
             If MsgBox("Confirma a geração do arquivo de Notas Fiscais de Entradas - Outras Notas?", vbQuestion + vbYesNo, My.Application.Info.Title) = vbNo Then
@@ -191,13 +194,12 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
 
 
             Dim vSql As String
-            Dim Rs_Arquivo As Recordset
 
             '*********************************************************************************
 
             vSql = "SELECT CDNOTFIS FROM EMFI WHERE FIGrNota = 'ENTRADA_OUTRAS_NOTAS' "
             vSql = vSql & "AND CDFILIA = '" & txt_Filial.Text & "' AND CDEMPR = '" & txt_Empresa.Text & "' "
-            vSql = vSql & "AND DTEMISSA BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "MM/dd/yyyy") & "', 101) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "MM/dd/yyyy") & "', 101) "
+            vSql = vSql & "AND DTEMISSA BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "MM\/dd\/yyyy") & "', 101) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "MM\/dd\/yyyy") & "', 101) "
 
             If IsNumeric(txt_SerieNF.Text) Then
                 vSql += "AND CdSeNota = '" & txt_SerieNF.Text & "' "
@@ -257,6 +259,7 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
 
 
         Catch ex As Exception
+            If Rs_Arquivo IsNot Nothing AndAlso Rs_Arquivo.State <> ObjectStateEnum.adStateClosed Then Rs_Arquivo.Close()
             Call Trata_Erros(ex.Message & vbNewLine & Reflection.MethodInfo.GetCurrentMethod.Name(), Me.Name)
         End Try
 
@@ -267,6 +270,8 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
     ''' This generator has no series filter, so txt_SerieNF is ignored.
     ''' </summary>
     Private Sub Gerar_Arquivo_Entradas_Compras()
+
+        Dim Rs_Arquivo As Recordset = Nothing
 
         Try
             If MsgBox("Confirma a geração do arquivo de Notas Fiscais de Compras - Entradas?", vbQuestion + vbYesNo, My.Application.Info.Title) = vbNo Then
@@ -301,14 +306,13 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
 
 
             Dim vSql As String
-            Dim Rs_Arquivo As Recordset
 
             '*********************************************************************************
 
             vSql = "SELECT NUMERONF FROM CMFI WHERE CmGruImp = 'COMPRAS_ENTRADAS' "
             vSql = vSql & "AND CDFILIA = '" & txt_Filial.Text & "' AND CDEMPR = '" & txt_Empresa.Text & "' "
             ' Purchases are filtered by DTCONSIG rather than by an emission date.
-            vSql = vSql & "AND DTCONSIG BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "MM/dd/yyyy") & "', 101) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "MM/dd/yyyy") & "', 101) "
+            vSql = vSql & "AND DTCONSIG BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "MM\/dd\/yyyy") & "', 101) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "MM\/dd\/yyyy") & "', 101) "
 
 
             Rs_Arquivo = New ADODB.Recordset
@@ -367,6 +371,7 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
             End With
 
         Catch ex As Exception
+            If Rs_Arquivo IsNot Nothing AndAlso Rs_Arquivo.State <> ObjectStateEnum.adStateClosed Then Rs_Arquivo.Close()
             Call Trata_Erros(ex.Message & vbNewLine & Reflection.MethodInfo.GetCurrentMethod.Name(), Me.Name)
         End Try
 
