@@ -6,11 +6,11 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
 #Region "Procedimentos - Internos"
 
     Private Sub Gerar_Arquivo_Pessoa_Conta_Ctb_Cliente()
+        Dim _RecordSet As ADODB.Recordset = Nothing
         Try
             Dim _MsgBox As MsgBoxResult
             Dim _Select As String
             Dim _Table As String
-            Dim _RecordSet As ADODB.Recordset
             Dim _Rotina As String
             Dim Arquivo As Mivorio_Tributario
 
@@ -93,6 +93,7 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
             _RecordSet.Close()
             _RecordSet = Nothing
         Catch Ex As Exception
+            If _RecordSet IsNot Nothing AndAlso _RecordSet.State <> CInt(ObjectStateEnum.adStateClosed) Then _RecordSet.Close()
             ' Errors are reported with the method name appended and are not rethrown, so the
             ' caller continues after a failure.
             Call Trata_Erros(Ex.Message + " - " + System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name)
@@ -100,11 +101,11 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
     End Sub
 
     Private Sub Gerar_Arquivo_Pessoa_Conta_Ctb_Fornecedor()
+        Dim _RecordSet As ADODB.Recordset = Nothing
         Try
             Dim _MsgBox As MsgBoxResult
             Dim _Select As String
             Dim _Table As String
-            Dim _RecordSet As ADODB.Recordset
             Dim _Rotina As String
             Dim Arquivo As Mivorio_Tributario
 
@@ -168,16 +169,17 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
             _RecordSet.Close()
             _RecordSet = Nothing
         Catch Ex As Exception
+            If _RecordSet IsNot Nothing AndAlso _RecordSet.State <> CInt(ObjectStateEnum.adStateClosed) Then _RecordSet.Close()
             Call Trata_Erros(Ex.Message + " - " + System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name)
         End Try
     End Sub
 
     Private Sub Gerar_Arquivo_Inventario()
+        Dim _RecordSet As ADODB.Recordset = Nothing
         Try
             Dim _MsgBox As MsgBoxResult
             Dim _Select As String
             Dim _Table As String
-            Dim _RecordSet As ADODB.Recordset
             Dim _Rotina As String
             Dim _Contabilista As String
             Dim Arquivo As Mivorio_Tributario
@@ -208,7 +210,7 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
             ' Single quotes in the branch and company text are doubled so the SQL literals stay
             ' well formed. Dates are sent as yyyy-MM-dd to match the converted IDInventario
             ' values.
-            CnBanco.Execute("Insert into ImportacaoTemp(Codigo_Usuario, ID, Data_Inventario, NF_Escrita_Fiscal, Situacao_Item, EFD_Bloco_H_Gera_Arquivo) select " + CStr(Codigo_Usuario) + ", IDInventario, Max(IDInventario)DtInventario, NotaFiscalID, Finalidade, 'N' from Inventario where Convert (Date, IDInventario, 103) <=  '" + Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") + "' and Convert (Date, IDInventario, 103) >= '" + Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") + "' and UF = '" + Replace(txt_Filial.Text, "'", "''") + "' and NotaFiscalID = '" + Replace(txt_Empresa.Text, "'", "''") + "' group by Finalidade, NotaFiscalID, IDInventario")
+            CnBanco.Execute("Insert into ImportacaoTemp(Codigo_Usuario, ID, Data_Inventario, NF_Escrita_Fiscal, Situacao_Item, EFD_Bloco_H_Gera_Arquivo) select " + CStr(Codigo_Usuario) + ", IDInventario, Max(IDInventario)DtInventario, NotaFiscalID, Finalidade, 'N' from Inventario where Convert (Date, IDInventario, 103) <=  '" + Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") + "' and Convert (Date, IDInventario, 103) >= '" + Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") + "' and UF = '" + Replace(txt_Filial.Text, "'", "''") + "' and NotaFiscalID = '" + Replace(txt_Empresa.Text, "'", "''") + "' group by Finalidade, NotaFiscalID, IDInventario")
 
             _Rotina = "Inventario"
 
@@ -262,6 +264,7 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
             _RecordSet.Close()
             _RecordSet = Nothing
         Catch Ex As Exception
+            If _RecordSet IsNot Nothing AndAlso _RecordSet.State <> CInt(ObjectStateEnum.adStateClosed) Then _RecordSet.Close()
             Call Trata_Erros(Ex.Message + " - " + System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name)
         End Try
     End Sub
