@@ -67,7 +67,7 @@ Partial Class frm_Integracao_WS_Mivorio_Tributario
         '---------------------------------------------------------------------------------------------------
         'PINTAR
         For I = 0 To TreeView.Nodes.Count - 1
-            If Mid(TreeView.Nodes(I).Text, 1, 16) = "PROCESSANDO ÁRVORE" Then
+            If Mid(TreeView.Nodes(I).Text, 1, 18) = "PROCESSANDO ÁRVORE" Then
                 TreeView.Nodes(I).BackColor = Color.Lavender
             End If
         Next
@@ -202,6 +202,7 @@ Partial Class frm_Integracao_WS_Mivorio_Tributario
                 End If
 
                 .Open(ssql_Consulta, , 2, 1) 'CursorTypeEnum.adOpenDynamic , LockTypeEnum.adLockOptimistic
+                Try
 
                 ssql_Consulta = String.Empty
                 If .RecordCount > 0 Then
@@ -242,7 +243,9 @@ Partial Class frm_Integracao_WS_Mivorio_Tributario
                     MsgBox("Não há dados a serem processados.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                 End If
 
+                Finally
                 .Close()
+                End Try
                 RSet = Nothing
             End With
 
