@@ -11,13 +11,14 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
 #Region "SAIDAS"
 
     Private Sub Gerar_Arquivo_Saidas_Cupom_Fiscal_REDUCAO_Z()
+        Dim Rs1 As ADODB.Recordset = Nothing
         Try
 
             If (MsgBox("Gerar integração das REDUÇÕES Z / LMCs ?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.No) Then
                 Exit Sub
             End If
             '......................................................................................... consiste dados
-            If IsDate(txt_DtFinal.Text) = False Then Call Provider_Erro(frm_Principal.ErrorProvider, txt_DtFinal, "Informe Data Final.")
+            If IsDate(txt_DtInicial.Text) = False Then Call Provider_Erro(frm_Principal.ErrorProvider, txt_DtInicial, "Informe Data Inicial.")
             If IsDate(txt_DtFinal.Text) = False Then Call Provider_Erro(frm_Principal.ErrorProvider, txt_DtFinal, "Informe Data Válida.")
             If IsNumeric(txt_Empresa.Text) = False Then Call Provider_Erro(frm_Principal.ErrorProvider, txt_Empresa, "Informe Empresa.")
             If IsNumeric(txt_Filial.Text) = False Then Call Provider_Erro(frm_Principal.ErrorProvider, txt_Filial, "Informe Filial.")
@@ -34,7 +35,7 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
 
             Mensagens += " AND LCTOFIS.DT_EMISSAO >= '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "' AND LCTOFIS.DT_EMISSAO <= '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "'"
 
-            Dim Rs1 As New ADODB.Recordset
+            Rs1 = New ADODB.Recordset
             With Rs1
                 .ActiveConnection = CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
@@ -83,6 +84,7 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
             Rs1 = Nothing
 
         Catch ex As Exception
+            If Rs1 IsNot Nothing AndAlso Rs1.State <> ObjectStateEnum.adStateClosed Then Rs1.Close()
             Call Trata_Erros(ex.Message & ".Erro na Rotina: " & MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
     End Sub
@@ -119,7 +121,7 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
                     .ActiveConnection = CnBanco
                     .CursorLocation = CursorLocationEnum.adUseClient
                 End With
-                Dim CMD As String = "SELECT CD_ENTIDADE, DS_ENTIDADE FROM ENTIDADE WHERE ENTIDADE.DS_ENTIDADE LIKE '%" & txt_Entidade.Text & "%' OR ENTIDADE.CD_ENTIDADE = " & txt_Entidade.Text & " ORDER BY ENTIDADE.CD_ENTIDADE"
+                Dim CMD As String = "SELECT CD_ENTIDADE, DS_ENTIDADE FROM ENTIDADE WHERE ENTIDADE.DS_ENTIDADE LIKE '%" & txt_Entidade.Text & "%' OR ENTIDADE.CD_ENTIDADE = " & txt_Entidade.Text & " ORDER BY CASE WHEN ENTIDADE.CD_ENTIDADE = " & txt_Entidade.Text & " THEN 0 ELSE 1 END, ENTIDADE.CD_ENTIDADE"
                 Rs.Open(CMD, , CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockReadOnly)
                 CMD = String.Empty
                 If Rs.RecordCount = 0 Then
