@@ -617,7 +617,7 @@ Public Class frm_Laudo_Analise_Caracteristicas_Quimicas
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
-                Comando = "SELECT * FROM DBO.SEL_LAUDO_ANALISE_CARACTERISTICAS_QUIMICAS WHERE (CD_LOTE = " & CLng(ed_Lote.Text) & ")"
+                Comando = "SELECT * FROM DBO.SEL_LAUDO_ANALISE_CARACTERISTICAS_QUIMICAS WHERE (CD_LOTE = " & CLng(ed_Lote.Text) & ") ORDER BY CD_ITEM"
 
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Name, 0, TbPesquisa, Comando)
 
@@ -732,10 +732,12 @@ Public Class frm_Laudo_Analise_Caracteristicas_Quimicas
         Try
             Select Case frm_Nome
                 Case "CHAMOU_CADASTRO"
-                    ' Localizar loads the header and grid itself, so the remaining setup steps are
+                    ' Localizar loads the header and grid itself, so those setup steps are
                     ' skipped on this path.
                     If Codigo_Pesquisado > 0 Then
+                        Alinha_Header()
                         Localizar()
+                        WindowState = FormWindowState.Maximized
                         Exit Sub
                     End If
             End Select
