@@ -79,9 +79,9 @@ Public Class frm_Login_Configuracao
                 Exit Sub
             End If
 
-            ' First save. The whole file is written in one pass. Values sit between two spaces
-            ' inside each tag, and the password is stored through clsCrypto with True. Load
-            ' reverses it with False.
+            ' First save. The whole file is written in one pass. The connection gets its own
+            ' Servidor_Conexao_<name> node, as load reads it, and the password is stored through
+            ' clsCrypto with True. Load reverses it with False.
             If IO.File.Exists(My.Application.Info.DirectoryPath & "\PROAPP.XML") = False Then
 
                 Dim fil As StreamWriter
@@ -89,13 +89,14 @@ Public Class frm_Login_Configuracao
                 fil = IO.File.CreateText(My.Application.Info.DirectoryPath & "\PROAPP.XML")
                 fil.WriteLine("<?xml version=""1.0""?>")
                 fil.WriteLine("<Servidores_Conexoes_Dados>")
-                fil.WriteLine("	<Servidor_Conexao>  " & TirarAcento(txt_Conexao.Text) & "  </Servidor_Conexao>")
-                fil.WriteLine("	<Endereço_IP>  " & TirarAcento(txt_IP.Text) & "  </Endereço_IP>")
-                fil.WriteLine("	<Nome_Base_Segurança>  " & TirarAcento(txt_Database.Text) & "  </Nome_Base_Segurança>")
-                fil.WriteLine("	<Usuario_Conexao>  " & txt_Usuario.Text & "  </Usuario_Conexao>")
-                fil.WriteLine("	<Senha_Conexao>  " & Crypto.clsCrypto(txt_Senha.Text, True) & "  </Senha_Conexao>")
-                ' The ODBC connection name is written twice, as Servidor_Conexao and as DataBase.
-                fil.WriteLine("	<DataBase>  " & TirarAcento(txt_Conexao.Text) & "  </DataBase>")
+                fil.WriteLine("	<Servidor_Conexao_" & TirarAcento(txt_Conexao.Text) & ">")
+                fil.WriteLine("		<Endereço_IP>" & TirarAcento(txt_IP.Text) & "</Endereço_IP>")
+                fil.WriteLine("		<Nome_Base_Segurança>" & TirarAcento(txt_Database.Text) & "</Nome_Base_Segurança>")
+                fil.WriteLine("		<Usuario_Conexao>" & txt_Usuario.Text & "</Usuario_Conexao>")
+                fil.WriteLine("		<Senha_Conexao>" & Crypto.clsCrypto(txt_Senha.Text, True) & "</Senha_Conexao>")
+                ' The ODBC connection name is written twice, in the element name and as DataBase.
+                fil.WriteLine("		<DataBase>" & TirarAcento(txt_Conexao.Text) & "</DataBase>")
+                fil.WriteLine("	</Servidor_Conexao_" & TirarAcento(txt_Conexao.Text) & ">")
                 fil.WriteLine("<Atualizador>")
                 fil.WriteLine("	<Caminho>  " & txt_Atualizador.Text & "  </Caminho>")
                 fil.WriteLine("</Atualizador>")
@@ -110,7 +111,7 @@ Public Class frm_Login_Configuracao
                 xmlDoc.XmlResolver = Nothing
                 xmlDoc.Load(Recebe_Arquivo)
 
-                Dim Recebe_Atualizador As XmlNode = xmlDoc.SelectSingleNode("Atualizador")
+                Dim Recebe_Atualizador As XmlNode = xmlDoc.SelectSingleNode("Servidores_Conexoes_Dados/Atualizador")
 
                 If Not Recebe_Atualizador Is Nothing Then
                     Dim I01 As Integer = 0
@@ -177,12 +178,13 @@ Public Class frm_Login_Configuracao
 
                         fil = IO.File.CreateText(My.Application.Info.DirectoryPath & "\PROAPP.XML")
                         fil.WriteLine(Linhas)
-                        fil.WriteLine("	<Servidor_Conexao>  " & TirarAcento(txt_Conexao.Text) & "  </Servidor_Conexao>")
-                        fil.WriteLine("	<Endereço_IP>  " & TirarAcento(txt_IP.Text) & "  </Endereço_IP>")
-                        fil.WriteLine("	<Nome_Base_Segurança>  " & TirarAcento(txt_Database.Text) & "  </Nome_Base_Segurança>")
-                        fil.WriteLine("	<Usuario_Conexao>  " & txt_Usuario.Text & "  </Usuario_Conexao>")
-                        fil.WriteLine("	<Senha_Conexao>  " & Crypto.clsCrypto(txt_Senha.Text, True) & "  </Senha_Conexao>")
-                        fil.WriteLine("	<DataBase>  " & TirarAcento(txt_Conexao.Text) & "  </DataBase>")
+                        fil.WriteLine("	<Servidor_Conexao_" & TirarAcento(txt_Conexao.Text) & ">")
+                        fil.WriteLine("		<Endereço_IP>" & TirarAcento(txt_IP.Text) & "</Endereço_IP>")
+                        fil.WriteLine("		<Nome_Base_Segurança>" & TirarAcento(txt_Database.Text) & "</Nome_Base_Segurança>")
+                        fil.WriteLine("		<Usuario_Conexao>" & txt_Usuario.Text & "</Usuario_Conexao>")
+                        fil.WriteLine("		<Senha_Conexao>" & Crypto.clsCrypto(txt_Senha.Text, True) & "</Senha_Conexao>")
+                        fil.WriteLine("		<DataBase>" & TirarAcento(txt_Conexao.Text) & "</DataBase>")
+                        fil.WriteLine("	</Servidor_Conexao_" & TirarAcento(txt_Conexao.Text) & ">")
                         fil.WriteLine("</Servidores_Conexoes_Dados>")
                         fil.Close()
                     End If
@@ -385,7 +387,7 @@ Public Class frm_Login_Configuracao
                     Next
                 End If
 
-                Dim Recebe_Atualizador As XmlNode = xmlDoc.SelectSingleNode("Atualizador")
+                Dim Recebe_Atualizador As XmlNode = xmlDoc.SelectSingleNode("Servidores_Conexoes_Dados/Atualizador")
 
                 If Not Recebe_Atualizador Is Nothing Then
                     Dim I01 As Integer = 0
@@ -415,7 +417,7 @@ Public Class frm_Login_Configuracao
                 If Not Recebe_Zoom Is Nothing Then
                     Dim I01 As Integer = 0
                     For I01 = 0 To Recebe_Zoom.ChildNodes.Count - 1
-                        Me.cmb_Zoom.Text = Recebe_Zoom.ChildNodes.Item(0).InnerText.ToString & " %"
+                        Me.cmb_Zoom.Text = Trim(Recebe_Zoom.ChildNodes.Item(0).InnerText.ToString) & " %"
                     Next
                 End If
 
@@ -439,7 +441,7 @@ Public Class frm_Login_Configuracao
                 If Not Recebe_User_01 Is Nothing Then
                     Dim I01 As Integer = 0
                     For I01 = 0 To Recebe_User_01.ChildNodes.Count - 1
-                        Me.cmb_Conexao_Multipla.Text = Recebe_User_01.ChildNodes.Item(0).InnerText.ToString
+                        Me.cmb_Conexao_Multipla.Text = Trim(Recebe_User_01.ChildNodes.Item(0).InnerText.ToString)
                     Next
                 End If
 
@@ -448,7 +450,7 @@ Public Class frm_Login_Configuracao
                 If Not Recebe_User_02 Is Nothing Then
                     Dim I01 As Integer = 0
                     For I01 = 0 To Recebe_User_02.ChildNodes.Count - 1
-                        Me.cmb_Salvar_Senha_Conexao.Text = Recebe_User_02.ChildNodes.Item(0).InnerText.ToString
+                        Me.cmb_Salvar_Senha_Conexao.Text = Trim(Recebe_User_02.ChildNodes.Item(0).InnerText.ToString)
                     Next
                 End If
 
