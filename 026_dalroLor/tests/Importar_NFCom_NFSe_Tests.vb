@@ -1,0 +1,204 @@
+Imports System.ComponentModel
+Imports System.Reflection
+Imports System.Text.RegularExpressions
+Imports dalroLor
+
+''' <summary>
+''' The NFS-e import screens (invoicing, frm_Importar_NFSe, and purchase entry,
+''' frm_Importar_NFSe_NotaFiscal_Entrada) as a user fills them: the import check with the management
+''' account and cost centre made mandatory and filled in, the management account field after a valid
+''' code is changed to one that does not exist, the city field against the branch's default city, and
+''' the duplicate check of an entry already written.
+''' Database cases run on a schema of this test; the program writes SQL Server's dialect, and the test
+''' connection takes dbo for the schema.
+''' </summary>
+Public Class Importar_NFCom_NFSe_Tests
+
+    Private Const Esquema As String = "h71d_teste"
+
+    Private Shared Function Traducao(Sql As String) As String
+        Return Regex.Replace(Replace(Sql, " WITH (NOLOCK)", ""), "\bDBO\.", "", RegexOptions.IgnoreCase)
+    End Function
+
+    Private Shared Sub Definir_Campo(Tela As Form, Nome As String, Valor As Object)
+        Tela.GetType().GetField(Nome, BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(Tela, Valor)
+    End Sub
+
+    Private Shared Function Chamar(Tela As Form, Nome As String, ParamArray Argumentos As Object()) As Object
+        Return Tela.GetType().GetMethod(Nome, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Tela, Argumentos)
+    End Function
+
+    Private Shared Sub Abrir_Esquema()
+        ConexaoBd.CnBanco = New ADODB.Connection
+        ConexaoBd.CnBanco.Open(Tela_Teste.Conexao())
+        Tela_Teste.Traduzir_Comandos(ConexaoBd.CnBanco, AddressOf Traducao)
+        ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS " & Esquema & " CASCADE")
+        ConexaoBd.CnBanco.Execute("CREATE SCHEMA " & Esquema)
+        ConexaoBd.CnBanco.Execute("SET search_path TO " & Esquema)
+    End Sub
+
+    Private Shared Sub Fechar_Esquema()
+        ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS " & Esquema & " CASCADE")
+        ConexaoBd.CnBanco.Close()
+    End Sub
+
+    ''' <summary>
+    ''' With the management account and the cost centre mandatory and both filled in, the import goes on to
+    ''' its confirmation instead of being refused for fields marked as invalid.
+    ''' </summary>
+    <Theory>
+    <InlineData(GetType(frm_Importar_NFSe), "CodigoCliente")>
+    <InlineData(GetType(frm_Importar_NFSe_NotaFiscal_Entrada), "CodigoFornecedor")>
+    Public Sub Importacao_com_conta_gerencial_e_centro_de_custo_obrigatorios_preenchidos_segue_para_confirmacao(Tipo As Type, Campo_Parte As String)
+        Dim Erros As New List(Of String)
+        Dim Mensagens = Tela_Teste.Executar(
+            Sub()
+                Dim Icones = Tela_Teste.Principal_Sem_Login()
+                Try
+                    Using Tela = CType(Activator.CreateInstance(Tipo), Form)
+                        Tela.CreateControl()
+                        For Each Nome In {"txtCarteira", "txtNaturezaEstoque", "txtFormaPagamento", "txtServico"}
+                            Tela_Teste.Achar(Of TextBox)(Tela, Nome).Text = "1"
+                        Next
+                        Tela_Teste.Achar(Of TextBox)(Tela, "txtContaGerencial").Text = "10"
+                        Tela_Teste.Achar(Of Label)(Tela, "lblContaGerencial").Text = "VENDAS"
+                        Tela_Teste.Achar(Of TextBox)(Tela, "txtCentroCusto").Text = "20"
+                        Tela_Teste.Achar(Of Label)(Tela, "lblCentroCusto").Text = "COMERCIAL"
+                        Definir_Campo(Tela, "_contaGerencialObrigatorio", True)
+                        Definir_Campo(Tela, "_centroCustoObrigatorio", True)
+
+                        Dim Metodo = Tipo.GetMethod("ValidarDadosParaImportacao", BindingFlags.Instance Or BindingFlags.NonPublic)
+                        Dim Notas = CType(Activator.CreateInstance(Metodo.GetParameters()(0).ParameterType), IList)
+                        Dim Nota = Activator.CreateInstance(Notas.GetType().GetGenericArguments()(0))
+                        Nota.GetType().GetProperty(Campo_Parte).SetValue(Nota, 5)
+                        Notas.Add(Nota)
+                        Metodo.Invoke(Tela, {Notas})
+
+                        Erros.Add(Icones.GetError(Tela_Teste.Achar(Of TextBox)(Tela, "txtContaGerencial")))
+                        Erros.Add(Icones.GetError(Tela_Teste.Achar(Of TextBox)(Tela, "txtCentroCusto")))
+                    End Using
+                Finally
+                    Tela_Teste.Definir_Principal(Nothing)
+                End Try
+            End Sub)
+        Assert.Equal({"", ""}, Erros.ToArray())
+        Assert.Equal({"Confirma a importação da(s) 1 NFS-e selecionada(s)?"}, Mensagens.ToArray())
+    End Sub
+
+    ''' <summary>
+    ''' A valid management account fills its description; changed then to a code that does not exist, the
+    ''' description is emptied and the field is marked, instead of the old description passing for the new code.
+    ''' </summary>
+    <Theory>
+    <InlineData(GetType(frm_Importar_NFSe))>
+    <InlineData(GetType(frm_Importar_NFSe_NotaFiscal_Entrada))>
+    Public Sub Conta_gerencial_trocada_por_codigo_inexistente_perde_a_descricao_e_e_marcada(Tipo As Type)
+        Dim Vistos As New List(Of String)
+        Dim Mensagens = Tela_Teste.Executar(
+            Sub()
+                Dim Icones = Tela_Teste.Principal_Sem_Login()
+                Abrir_Esquema()
+                Try
+                    ConexaoBd.CnBanco.Execute("CREATE TABLE SEL_CONTABIL_PLANO_CONTAS_GERENCIAL (CD_CONTA_GERENCIAL INT, DS_CONTA_GERENCIAL VARCHAR(40), " &
+                                              "CD_CENTRO_CUSTO INT, DS_CENTRO_CUSTO VARCHAR(40), CD_EMPRESA INT, X_ATIVO INT)")
+                    ConexaoBd.CnBanco.Execute("INSERT INTO SEL_CONTABIL_PLANO_CONTAS_GERENCIAL VALUES (10, 'VENDAS', 20, 'COMERCIAL', 1, 1)")
+                    Variaveis.Codigo_Empresa = 1
+
+                    Using Tela = CType(Activator.CreateInstance(Tipo), Form)
+                        Tela.CreateControl()
+                        Dim Conta = Tela_Teste.Achar(Of TextBox)(Tela, "txtContaGerencial")
+                        Dim Descricao = Tela_Teste.Achar(Of Label)(Tela, "lblContaGerencial")
+                        For Each Codigo In {"10", "99"}
+                            Conta.Text = Codigo
+                            Tela_Teste.Levantar(Conta, "OnValidating", New CancelEventArgs)
+                            Vistos.Add(Descricao.Text & "|" & Icones.GetError(Conta))
+                        Next
+                    End Using
+                Finally
+                    Fechar_Esquema()
+                    Tela_Teste.Definir_Principal(Nothing)
+                End Try
+            End Sub)
+        Assert.Empty(Mensagens)
+        Assert.Equal({"VENDAS|", "|Nenhum(a) Conta Gerencial encontrado(a) com este código."}, Vistos.ToArray())
+    End Sub
+
+    ''' <summary>
+    ''' The city field takes another valid city than the branch's and keeps it while the defaults are reloaded;
+    ''' an unknown city is marked and left as typed, without reloading the branch's city over it, and focus may
+    ''' still leave the field.
+    ''' </summary>
+    <Theory>
+    <InlineData(GetType(frm_Importar_NFSe))>
+    <InlineData(GetType(frm_Importar_NFSe_NotaFiscal_Entrada))>
+    Public Sub Cidade_escolhida_fica_no_campo_e_cidade_inexistente_nao_recarrega_a_da_filial(Tipo As Type)
+        Dim Vistos As New List(Of String)
+        Dim Mensagens = Tela_Teste.Executar(
+            Sub()
+                Dim Icones = Tela_Teste.Principal_Sem_Login()
+                Abrir_Esquema()
+                Try
+                    ConexaoBd.CnBanco.Execute("CREATE TABLE TBL_ENDERECO_CIDADES (CD_CIDADE INT, DS_CIDADE VARCHAR(40), CD_MODULO_NFSE_IMPORTACAO INT)")
+                    ConexaoBd.CnBanco.Execute("INSERT INTO TBL_ENDERECO_CIDADES VALUES (1, 'LONDRINA', 1), (2, 'CURITIBA', 1)")
+                    ConexaoBd.CnBanco.Execute("CREATE TABLE TBL_ENTIDADES (CD_ENTIDADE INT, CD_CIDADE INT)")
+                    ConexaoBd.CnBanco.Execute("INSERT INTO TBL_ENTIDADES VALUES (40, 1)")
+                    ConexaoBd.CnBanco.Execute("CREATE TABLE TBL_EMPRESAS_FILIAIS (CD_FILIAL INT, CD_ENTIDADE INT, NR_REGIME_APURACAO_CUSTOS INT)")
+                    ConexaoBd.CnBanco.Execute("INSERT INTO TBL_EMPRESAS_FILIAIS VALUES (1, 40, 1)")
+                    ConexaoBd.CnBanco.Execute("CREATE TABLE TBL_CONFIGURACOES_PADRAO_SISTEMA (CD_CONFIGURACAO INT, X_CONTA_GERENCIAL_OBRIGATORIA BOOLEAN, X_DESDOBRAMENTO_CUSTO_OBRIGATORIO BOOLEAN)")
+                    ConexaoBd.CnBanco.Execute("INSERT INTO TBL_CONFIGURACOES_PADRAO_SISTEMA VALUES (1, FALSE, FALSE)")
+                    Variaveis.Codigo_Filial = 1
+
+                    Using Tela = CType(Activator.CreateInstance(Tipo), Form)
+                        Tela.CreateControl()
+                        Dim Cidade = Tela_Teste.Achar(Of TextBox)(Tela, "txtCidade")
+                        Dim Descricao = Tela_Teste.Achar(Of Label)(Tela, "lblCidade")
+                        For Each Codigo In {"2", "99"}
+                            Cidade.Text = Codigo
+                            Dim Validacao As New CancelEventArgs
+                            Tela_Teste.Levantar(Cidade, "OnValidating", Validacao)
+                            Vistos.Add(Cidade.Text & "|" & Descricao.Text & "|" & Icones.GetError(Cidade) & "|" & Validacao.Cancel)
+                        Next
+                    End Using
+                Finally
+                    Fechar_Esquema()
+                    Tela_Teste.Definir_Principal(Nothing)
+                End Try
+            End Sub)
+        Assert.Empty(Mensagens)
+        Assert.Equal({"2|CURITIBA||False", "99||Nenhum(a) Cidade encontrado(a) com este código.|False"}, Vistos.ToArray())
+    End Sub
+
+    ''' <summary>
+    ''' An NFS-e already entered as a purchase of the supplier (its number with the NFSE species, same series) is
+    ''' found as a duplicate; another number of the same supplier is not.
+    ''' </summary>
+    <Fact>
+    Public Sub Nfse_ja_lancada_como_entrada_do_fornecedor_e_apontada_como_duplicada()
+        Dim Duplicadas As New List(Of Boolean)
+        Dim Mensagens = Tela_Teste.Executar(
+            Sub()
+                Abrir_Esquema()
+                Try
+                    ConexaoBd.CnBanco.Execute("CREATE TABLE TBL_COMPRAS_NOTAFISCAL_ENTRADA (CD_ENTRADA INT, CD_FORNECEDOR INT, NR_DOCUMENTO VARCHAR(20), DS_SERIE VARCHAR(5))")
+                    ConexaoBd.CnBanco.Execute("INSERT INTO TBL_COMPRAS_NOTAFISCAL_ENTRADA VALUES (31, 7, '123NFSE', '1')")
+
+                    Using Tela As New frm_Importar_NFSe_NotaFiscal_Entrada, Grade As New DataGridView
+                        Tela.CreateControl()
+                        Grade.Columns.Add("Documento", "Documento")
+                        Grade.Columns.Add("CodigoFornecedor", "CodigoFornecedor")
+                        Grade.Columns.Add("Serie", "Serie")
+                        Grade.Rows.Add("123", 7, "1")
+                        Grade.Rows.Add("124", 7, "1")
+                        For Linha As Integer = 0 To 1
+                            Duplicadas.Add(CBool(Chamar(Tela, "IsNotaDuplicadaNoBanco", Grade.Rows(Linha).Cells)))
+                        Next
+                    End Using
+                Finally
+                    Fechar_Esquema()
+                End Try
+            End Sub)
+        Assert.Empty(Mensagens)
+        Assert.Equal({True, False}, Duplicadas.ToArray())
+    End Sub
+
+End Class
