@@ -1,0 +1,108 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Text.RegularExpressions
+Imports dalroLor
+
+''' <summary>
+''' The NF-e import screens on the program's connection to a schema of this test: the products of an entry's XML
+''' registered from frm_Importar_NFe_NotaFiscal_Entrada (found again by name, each new one with its own barcode).
+''' The program writes SQL Server's dialect; the test connection drops the NOLOCK hint, takes dbo for the test's
+''' schema and COALESCE for ISNULL, and the schema gives GETDATE.
+''' </summary>
+Public Class Importar_NFe_Tests
+
+    Private Const Esquema As String = "h71e_teste"
+
+    Private Shared Function Traducao(Sql As String) As String
+        Sql = Regex.Replace(Replace(Sql, " WITH (NOLOCK)", ""), "\bDBO\.", "", RegexOptions.IgnoreCase)
+        Return Regex.Replace(Sql, "\bISNULL\(", "COALESCE(", RegexOptions.IgnoreCase)
+    End Function
+
+    ''' <summary>
+    ''' Two products of supplier 5's XML, neither linked: "CAIXA D'AGUA", which an earlier import registered as
+    ''' material 1000 without its quote, and "PARAFUSO", new, whose reduction and ICMS rate came empty. The user is
+    ''' asked about the product of the same name, and the new ones get codes 1001 and 1002, each with its own barcode
+    ''' after the company's nine-digit prefix.
+    ''' </summary>
+    <Fact>
+    Public Sub Cadastro_de_produtos_acha_o_nome_com_apostrofo_e_da_a_cada_produto_novo_o_seu_codigo_de_barras()
+        Dim Codigos As New List(Of String)
+        Dim Xml As String = Path.Combine(Path.GetTempPath(), "h71e_nfe.xml")
+        File.WriteAllText(Xml, "<nfeProc><NFe><infNFe><emit><CNPJ>12345678000195</CNPJ><xNome>FORNECEDOR TESTE</xNome>" &
+                               "<enderEmit><xLgr>RUA A</xLgr><nro>10</nro><xBairro>CENTRO</xBairro><cMun>4314902</cMun><CEP>90000000</CEP></enderEmit>" &
+                               "<IE>123</IE></emit></infNFe></NFe></nfeProc>")
+        Dim Mensagens = Tela_Teste.Executar(
+            Sub()
+                Tela_Teste.Principal_Sem_Login()
+                ConexaoBd.CnBanco = New ADODB.Connection
+                ConexaoBd.CnBanco.Open(Tela_Teste.Conexao())
+                Tela_Teste.Traduzir_Comandos(ConexaoBd.CnBanco, AddressOf Traducao)
+                Variaveis.Codigo_Usuario = 1
+                Variaveis.Codigo_Filial = 1
+                Variaveis.Nr_Prefixo_Codigo_Barras = 789123456
+                Try
+                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS " & Esquema & " CASCADE")
+                    ConexaoBd.CnBanco.Execute("CREATE SCHEMA " & Esquema)
+                    ConexaoBd.CnBanco.Execute("SET search_path TO " & Esquema)
+                    ConexaoBd.CnBanco.Execute(
+                        "CREATE FUNCTION GETDATE() RETURNS TIMESTAMP LANGUAGE SQL AS 'SELECT LOCALTIMESTAMP'; " &
+                        "CREATE TABLE TBL_EMPRESAS_FILIAIS (CD_FILIAL INT, CD_ENTIDADE INT); INSERT INTO TBL_EMPRESAS_FILIAIS VALUES (1, 99); " &
+                        "CREATE TABLE TBL_ENDERECO_CIDADES (CD_CIDADE INT, CD_RAIS INT); INSERT INTO TBL_ENDERECO_CIDADES VALUES (7, 4314902); " &
+                        "CREATE TABLE TBL_ENTIDADES (CD_ENTIDADE INT, NR_CPFCNPJ VARCHAR(20), X_FORNECEDOR INT); INSERT INTO TBL_ENTIDADES VALUES (5, '12.345.678/0001-95', 0); " &
+                        "CREATE TABLE TBL_CONFIGURACOES_PADRAO_SISTEMA (X_PERMITIR_COD_IDENTIFICACAO_IGUAL_DETALHAMENTO BOOLEAN); " &
+                        "CREATE TABLE TBL_MATERIAIS_UNIDADE (CD_UNIDADE INT, CD_USUARIO INT, CD_USUARIOAT INT, DS_UNIDADE VARCHAR(30), DS_ABREVIATURA VARCHAR(3), DS_OBS VARCHAR(60)); " &
+                        "INSERT INTO TBL_MATERIAIS_UNIDADE (CD_UNIDADE, DS_ABREVIATURA) VALUES (1, 'UN'); " &
+                        "CREATE TABLE TMP_NFE_IMPORTAR_ARMAMENTO (DS_CODIGO_MATERIAL_FORNECEDOR VARCHAR(60), CD_USUARIO INT); " &
+                        "CREATE TABLE TBL_MATERIAIS_GENERO (CD_GENERO VARCHAR(2)); " &
+                        "CREATE TABLE TMP_NFE_IMPORTAR_ITENS (CD_ID INT, CD_USUARIO INT, DS_MATERIAL VARCHAR(200)); INSERT INTO TMP_NFE_IMPORTAR_ITENS VALUES (1, 1, 'CAIXA D''AGUA'), (2, 1, 'PARAFUSO'); " &
+                        "CREATE TABLE TBL_MATERIAIS (CD_MATERIAL INT, CD_ORIGEM INT, CD_FORNECEDOR INT, CD_CODBARRA VARCHAR(20), CD_REFERENCIA VARCHAR(20), CD_IDENTIFICACAO VARCHAR(60), " &
+                        "CD_USUARIO INT, CD_USUARIOAT INT, CD_CME_DUF INT, CD_CME_FUF INT, CD_GRADE_TRIBUTARIA INT, CD_UNIDADE INT, DS_MATERIAL VARCHAR(200), DS_MATERIAL_NF VARCHAR(200), " &
+                        "CD_NCM VARCHAR(10), CD_SUBGRUPO INT, CD_TIPO_ITEM VARCHAR(5), CD_GENERO VARCHAR(5), DT_ATUALIZACAO TIMESTAMP, AL_ICMS_DENTRO_UF NUMERIC(10,2), " &
+                        "NR_SITTRIBUTARIA_ECF VARCHAR(2), NR_MARGEM_SITUACAO_TRIBUTARIA NUMERIC(10,2), NR_PERCENTUAL_RED_ICMS NUMERIC(10,2), CD_CONTROLE_ARMAMENTO INT); " &
+                        "INSERT INTO TBL_MATERIAIS (CD_MATERIAL, CD_CODBARRA, DS_MATERIAL) VALUES (1000, '7891234560005', 'CAIXA DAGUA'); " &
+                        "CREATE TABLE TBL_MATERIAIS_FORNECEDOR (CD_MATERIAL INT, CD_FORNECEDOR INT, CD_UNIDADE_CONVERSAO INT, CD_ITEM INT, CD_MATERIAL_FORNECEDOR VARCHAR(60), CD_USUARIO INT, CD_USUARIOAT INT)")
+
+                    Using Tela As New frm_Importar_NFe_NotaFiscal_Entrada
+                        Tela.CreateControl()
+                        Achar(Of TextBox)(Tela, "ed_ArquivoXML").Text = Xml
+                        Achar(Of TextBox)(Tela, "txt_SubGrupo").Text = "3"
+                        Achar(Of TextBox)(Tela, "txt_Tipo_Item").Text = "00"
+                        GetType(frm_Importar_NFe_NotaFiscal_Entrada).GetField("X_Gera_Codigo_Barras_Produtos_Novos", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(Tela, True)
+
+                        Dim Itens As New DataTable
+                        For Each Coluna In {"CD_ID", "CD_MATERIAL", "CD_MATERIAL_VINCULADO", "DS_MATERIAL", "DS_UNIDADE", "CD_NCM", "CD_ORIGEM",
+                                            "NR_MARGEM_SITUACAO_TRIBUTARIA", "PR_REDUCAO", "AL_ICMS", "CD_UNIDADE_CONVERSAO"}
+                            Itens.Columns.Add(Coluna)
+                        Next
+                        Itens.Rows.Add(1, "A1", DBNull.Value, "CAIXA D'AGUA", "UN", "39251000", 0, 0, 0, 12, DBNull.Value)
+                        Itens.Rows.Add(2, "P7", DBNull.Value, "PARAFUSO", "UN", "73181500", 0, 0, DBNull.Value, DBNull.Value, DBNull.Value)
+                        Dim Grade = Achar(Of DataGridView)(Tela, "dgv_Produtos")
+                        Grade.DataSource = Itens
+                        Grade.SelectAll()
+                        Levantar(Achar(Of Button)(Tela, "btn_Importar_Produtos"), "OnClick", EventArgs.Empty)
+                    End Using
+
+                    Dim Rs As ADODB.Recordset = ConexaoBd.CnBanco.Execute("SELECT CD_MATERIAL || ':' || DS_MATERIAL || ':' || CD_CODBARRA AS DS FROM TBL_MATERIAIS WHERE CD_MATERIAL > 1000 ORDER BY CD_MATERIAL")
+                    Do While Not Rs.EOF
+                        Codigos.Add(CStr(Rs.Fields("DS").Value))
+                        Rs.MoveNext()
+                    Loop
+                    Rs.Close()
+                Finally
+                    Variaveis.Nr_Prefixo_Codigo_Barras = 0
+                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS " & Esquema & " CASCADE")
+                    ConexaoBd.CnBanco.Close()
+                    Tela_Teste.Definir_Principal(Nothing)
+                    File.Delete(Xml)
+                End Try
+            End Sub)
+        Assert.Equal({"Confirma Cadastrar Produtos?",
+                      "Já Existe um Produto com o Nome: CAIXA D'AGUA" & vbNewLine & vbNewLine & "Confirma Novo Cadastro?" & vbNewLine & vbNewLine &
+                      "Sim - Cadastra Novo Produto." & vbNewLine & "Não - Vincular Código do Produto ao Fornecedor.",
+                      "Produtos Cadastrados com Sucesso!"}, Mensagens.ToArray())
+        Assert.Equal(2, Codigos.Count)
+        Assert.Equal(2, Codigos.Select(Function(c) c.Split(":"c)(2)).Distinct().Count())
+        Assert.All(Codigos, Sub(c) Assert.StartsWith(c.Split(":"c)(0), c.Split(":"c)(2).Substring(9)))
+    End Sub
+
+End Class
