@@ -5,7 +5,8 @@ Imports dalroLor
 
 ''' <summary>
 ''' The NF-e import screens on the program's connection to a schema of this test: the products of an entry's XML
-''' registered from frm_Importar_NFe_NotaFiscal_Entrada (found again by name, each new one with its own barcode).
+''' registered from frm_Importar_NFe_NotaFiscal_Entrada (found again by name, each new one with its own barcode), and
+''' frm_Importar_NFe's report of the products the suppliers have not configured.
 ''' The program writes SQL Server's dialect; the test connection drops the NOLOCK hint, takes dbo for the test's
 ''' schema and COALESCE for ISNULL, and the schema gives GETDATE.
 ''' </summary>
@@ -103,6 +104,56 @@ Public Class Importar_NFe_Tests
         Assert.Equal(2, Codigos.Count)
         Assert.Equal(2, Codigos.Select(Function(c) c.Split(":"c)(2)).Distinct().Count())
         Assert.All(Codigos, Sub(c) Assert.StartsWith(c.Split(":"c)(0), c.Split(":"c)(2).Substring(9)))
+    End Sub
+
+    ''' <summary>
+    ''' Two notes ticked on frm_Importar_NFe, of suppliers 12 and 1, each with an item its supplier has not configured:
+    ''' the report of products not configured lists each item under its own supplier's header.
+    ''' </summary>
+    <Fact>
+    Public Sub Relatorio_de_produtos_nao_configurados_lista_cada_item_sob_o_seu_fornecedor()
+        Dim Valido As Object = Nothing
+        Dim Relatorio As String = ""
+        Tela_Teste.Executar(
+            Sub()
+                Tela_Teste.Principal_Sem_Login()
+                ConexaoBd.CnBanco = New ADODB.Connection
+                ConexaoBd.CnBanco.Open(Tela_Teste.Conexao())
+                Tela_Teste.Traduzir_Comandos(ConexaoBd.CnBanco, AddressOf Traducao)
+                Variaveis.Codigo_Usuario = 1
+                Variaveis.Codigo_Filial = 1
+                Try
+                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS " & Esquema & " CASCADE")
+                    ConexaoBd.CnBanco.Execute("CREATE SCHEMA " & Esquema)
+                    ConexaoBd.CnBanco.Execute("SET search_path TO " & Esquema)
+                    ConexaoBd.CnBanco.Execute(
+                        "CREATE TABLE TBL_EMPRESAS_FILIAIS (CD_FILIAL INT, CD_ENTIDADE INT); INSERT INTO TBL_EMPRESAS_FILIAIS VALUES (1, 99); " &
+                        "CREATE TABLE TBL_MATERIAIS_FORNECEDOR (CD_MATERIAL INT, CD_FORNECEDOR INT, CD_MATERIAL_FORNECEDOR VARCHAR(60)); " &
+                        "CREATE TABLE TMP_NFE_IMPORTAR_ITENS (CD_ID INT, CD_USUARIO INT, NR_CHAVE_NFE VARCHAR(44), CD_FORNECEDOR INT, CD_MATERIAL_VINCULADO INT, CD_MATERIAL VARCHAR(60), DS_MATERIAL VARCHAR(200)); " &
+                        "INSERT INTO TMP_NFE_IMPORTAR_ITENS VALUES (1, 1, 'CHAVE-A', 12, NULL, 'X1', 'TUBO'), (2, 1, 'CHAVE-B', 1, NULL, 'Y1', 'LUVA')")
+
+                    Using Tela As New frm_Importar_NFe
+                        Tela.CreateControl()
+                        ' The company does not take the suppliers' codes as its own (its setting, read at load).
+                        GetType(frm_Importar_NFe).GetField("utilizarCodigoInternoImportacaoXML", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(Tela, False)
+                        Dim Notas As New DataTable
+                        Notas.Columns.Add("X_IMPORTAR", GetType(Boolean))
+                        Notas.Columns.Add("nChave")
+                        Notas.Rows.Add(True, "CHAVE-A")
+                        Notas.Rows.Add(True, "CHAVE-B")
+                        Achar(Of DataGridView)(Tela, "dgv_Pesquisa").DataSource = Notas
+                        Valido = GetType(frm_Importar_NFe).GetMethod("Validar_Produtos", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Tela, Nothing)
+                        Relatorio = Variaveis.txt_DescCampo
+                    End Using
+                Finally
+                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS " & Esquema & " CASCADE")
+                    ConexaoBd.CnBanco.Close()
+                    Tela_Teste.Definir_Principal(Nothing)
+                End Try
+            End Sub)
+        Assert.Equal(False, Valido)
+        Assert.Equal({"PRODUTOS NÃO CONFIGURADOS PARA O FORNECEDOR: 12", "X1: TUBO", "PRODUTOS NÃO CONFIGURADOS PARA O FORNECEDOR: 1", "Y1: LUVA"},
+                     Relatorio.Split({vbNewLine}, StringSplitOptions.RemoveEmptyEntries).Where(Function(l) Not l.StartsWith("*")).Select(Function(l) Regex.Replace(l, " +", " ")).ToArray())
     End Sub
 
 End Class
