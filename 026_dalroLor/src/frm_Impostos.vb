@@ -20,11 +20,10 @@ Partial Public Class frm_Impostos
 
 
     ''' <summary>
-    ''' Both recordsets start as Nothing and are visible only inside this form. Any member used
-    ''' before a recordset is assigned will throw, so code that reads them has to run after they
-    ''' have been opened.
+    ''' Both recordsets are visible only inside this form. The taxes table is created with the
+    ''' form, and its connection is set at load; the permissions are read at load.
     ''' </summary>
-    Private TbImpostos As Recordset
+    Private TbImpostos As New Recordset
     Private TbPermissoes As Recordset
 
     ''' <summary>
