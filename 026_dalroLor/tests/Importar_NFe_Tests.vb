@@ -40,6 +40,7 @@ Public Class Importar_NFe_Tests
                 Tela_Teste.Traduzir_Comandos(ConexaoBd.CnBanco, AddressOf Traducao)
                 Variaveis.Codigo_Usuario = 1
                 Variaveis.Codigo_Filial = 1
+                Variaveis.Codigo_Empresa = 1
                 Variaveis.Nr_Prefixo_Codigo_Barras = 789123456
                 Try
                     ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS " & Esquema & " CASCADE")
@@ -47,7 +48,7 @@ Public Class Importar_NFe_Tests
                     ConexaoBd.CnBanco.Execute("SET search_path TO " & Esquema)
                     ConexaoBd.CnBanco.Execute(
                         "CREATE FUNCTION GETDATE() RETURNS TIMESTAMP LANGUAGE SQL AS 'SELECT LOCALTIMESTAMP'; " &
-                        "CREATE TABLE TBL_EMPRESAS_FILIAIS (CD_FILIAL INT, CD_ENTIDADE INT); INSERT INTO TBL_EMPRESAS_FILIAIS VALUES (1, 99); " &
+                        "CREATE TABLE TBL_EMPRESAS_FILIAIS (CD_FILIAL INT, CD_EMPRESA INT, CD_ENTIDADE INT); INSERT INTO TBL_EMPRESAS_FILIAIS VALUES (1, 1, 99); " &
                         "CREATE TABLE TBL_ENDERECO_CIDADES (CD_CIDADE INT, CD_RAIS INT); INSERT INTO TBL_ENDERECO_CIDADES VALUES (7, 4314902); " &
                         "CREATE TABLE TBL_ENTIDADES (CD_ENTIDADE INT, NR_CPFCNPJ VARCHAR(20), X_FORNECEDOR INT); INSERT INTO TBL_ENTIDADES VALUES (5, '12.345.678/0001-95', 0); " &
                         "CREATE TABLE TBL_CONFIGURACOES_PADRAO_SISTEMA (X_PERMITIR_COD_IDENTIFICACAO_IGUAL_DETALHAMENTO BOOLEAN); " &
@@ -122,12 +123,13 @@ Public Class Importar_NFe_Tests
                 Tela_Teste.Traduzir_Comandos(ConexaoBd.CnBanco, AddressOf Traducao)
                 Variaveis.Codigo_Usuario = 1
                 Variaveis.Codigo_Filial = 1
+                Variaveis.Codigo_Empresa = 1
                 Try
                     ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS " & Esquema & " CASCADE")
                     ConexaoBd.CnBanco.Execute("CREATE SCHEMA " & Esquema)
                     ConexaoBd.CnBanco.Execute("SET search_path TO " & Esquema)
                     ConexaoBd.CnBanco.Execute(
-                        "CREATE TABLE TBL_EMPRESAS_FILIAIS (CD_FILIAL INT, CD_ENTIDADE INT); INSERT INTO TBL_EMPRESAS_FILIAIS VALUES (1, 99); " &
+                        "CREATE TABLE TBL_EMPRESAS_FILIAIS (CD_FILIAL INT, CD_EMPRESA INT, CD_ENTIDADE INT); INSERT INTO TBL_EMPRESAS_FILIAIS VALUES (1, 1, 99); " &
                         "CREATE TABLE TBL_MATERIAIS_FORNECEDOR (CD_MATERIAL INT, CD_FORNECEDOR INT, CD_MATERIAL_FORNECEDOR VARCHAR(60)); " &
                         "CREATE TABLE TMP_NFE_IMPORTAR_ITENS (CD_ID INT, CD_USUARIO INT, NR_CHAVE_NFE VARCHAR(44), CD_FORNECEDOR INT, CD_MATERIAL_VINCULADO INT, CD_MATERIAL VARCHAR(60), DS_MATERIAL VARCHAR(200)); " &
                         "INSERT INTO TMP_NFE_IMPORTAR_ITENS VALUES (1, 1, 'CHAVE-A', 12, NULL, 'X1', 'TUBO'), (2, 1, 'CHAVE-B', 1, NULL, 'Y1', 'LUVA')")
