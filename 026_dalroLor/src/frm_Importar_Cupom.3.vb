@@ -130,40 +130,40 @@ Partial Public Class frm_Importar_Cupom
                 LSQL = String.Empty
                 Try
 
-                ' If no sale matches, the wallet, payment method and salesperson boxes keep their
-                ' current contents.
-                If Tb_CupomFiscal.RecordCount > 0 Then
-                    Dim _Cancel As New CancelEventArgs
+                    ' If no sale matches, the wallet, payment method and salesperson boxes keep their
+                    ' current contents.
+                    If Tb_CupomFiscal.RecordCount > 0 Then
+                        Dim _Cancel As New CancelEventArgs
 
-                    ' Each default is filled only when the box holds no number yet, so a value the
-                    ' staff typed is never overwritten.
-                    If Not IsNumeric(Me.txt_Carteira.Text) Then
-                        If IsNumeric(Tb_CupomFiscal.Fields("CD_CARTEIRA").Value) Then
-                            Me.txt_Carteira.Text = Tb_CupomFiscal.Fields("CD_CARTEIRA").Value
+                        ' Each default is filled only when the box holds no number yet, so a value the
+                        ' staff typed is never overwritten.
+                        If Not IsNumeric(Me.txt_Carteira.Text) Then
+                            If IsNumeric(Tb_CupomFiscal.Fields("CD_CARTEIRA").Value) Then
+                                Me.txt_Carteira.Text = Tb_CupomFiscal.Fields("CD_CARTEIRA").Value
 
-                            ' The Validating handler is called directly so a filled-in default
-                            ' gets the same handling as a typed value. The same _Cancel is passed
-                            ' to all three calls, and its result is not checked here.
-                            Call Me.txt_Carteira_Validating(Me, _Cancel)
+                                ' The Validating handler is called directly so a filled-in default
+                                ' gets the same handling as a typed value. The same _Cancel is passed
+                                ' to all three calls, and its result is not checked here.
+                                Call Me.txt_Carteira_Validating(Me, _Cancel)
+                            End If
+                        End If
+
+                        If Not IsNumeric(Me.txt_FrPagto.Text) Then
+                            If IsNumeric(Tb_CupomFiscal.Fields("CD_FORMA_PAGAMENTO").Value) Then
+                                Me.txt_FrPagto.Text = Tb_CupomFiscal.Fields("CD_FORMA_PAGAMENTO").Value
+
+                                Call Me.txt_FrPagto_Validating(Me, _Cancel)
+                            End If
+                        End If
+
+                        If Not IsNumeric(Me.txt_Vendedor.Text) Then
+                            If IsNumeric(Tb_CupomFiscal.Fields("CD_VENDEDOR").Value) Then
+                                Me.txt_Vendedor.Text = Tb_CupomFiscal.Fields("CD_VENDEDOR").Value
+
+                                Call Me.txt_Vendedor_Validating(Me, _Cancel)
+                            End If
                         End If
                     End If
-
-                    If Not IsNumeric(Me.txt_FrPagto.Text) Then
-                        If IsNumeric(Tb_CupomFiscal.Fields("CD_FORMA_PAGAMENTO").Value) Then
-                            Me.txt_FrPagto.Text = Tb_CupomFiscal.Fields("CD_FORMA_PAGAMENTO").Value
-
-                            Call Me.txt_FrPagto_Validating(Me, _Cancel)
-                        End If
-                    End If
-
-                    If Not IsNumeric(Me.txt_Vendedor.Text) Then
-                        If IsNumeric(Tb_CupomFiscal.Fields("CD_VENDEDOR").Value) Then
-                            Me.txt_Vendedor.Text = Tb_CupomFiscal.Fields("CD_VENDEDOR").Value
-
-                            Call Me.txt_Vendedor_Validating(Me, _Cancel)
-                        End If
-                    End If
-                End If
 
                 Finally
                 ' The recordset is closed here on every path, whether or not a sale was found.

@@ -126,19 +126,19 @@ Partial Public Class frm_Importar_NFCe
                       "FROM DBO.TBL_MENSAGENS " &
                       "WHERE CD_MENSAGEM = " & txt_OBSSped.Text
                     Try
-                    Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Name, 0, RsTabela, SQL)
-                    SQL = String.Empty
+                        Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Name, 0, RsTabela, SQL)
+                        SQL = String.Empty
 
-                    If .RecordCount = 0 Then
-                        lbl_OBSSped.Text = ""
-                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_OBSSped, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
-                        ' Only this field cancels validation and keeps focus on an unknown code;
-                        ' the nature and tax grid fields only show the error icon.
-                        e.Cancel = True
-                    Else
-                        lbl_OBSSped.Text = RsTabela.Fields("DS_MENSAGEM").Value
-                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_OBSSped, "", ErrorIconAlignment.MiddleLeft)
-                    End If
+                        If .RecordCount = 0 Then
+                            lbl_OBSSped.Text = ""
+                            Call Provider_Erro(frm_Principal.ErrorProvider, txt_OBSSped, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
+                            ' Only this field cancels validation and keeps focus on an unknown code;
+                            ' the nature and tax grid fields only show the error icon.
+                            e.Cancel = True
+                        Else
+                            lbl_OBSSped.Text = RsTabela.Fields("DS_MENSAGEM").Value
+                            Call Provider_Erro(frm_Principal.ErrorProvider, txt_OBSSped, "", ErrorIconAlignment.MiddleLeft)
+                        End If
                     Finally
                         If .State <> ObjectStateEnum.adStateClosed Then .Close()
                     End Try

@@ -195,55 +195,55 @@ Partial Public Class frm_Importar_NFCom
                 Dim str_sql As String = ""
 
                 Try
-                With rs
+                    With rs
 
-                    .ActiveConnection = ConexaoBd.CnBanco
-                    .CursorLocation = 3
+                        .ActiveConnection = ConexaoBd.CnBanco
+                        .CursorLocation = 3
 
-                    str_sql = "SELECT * FROM DBO.TBL_ENTIDADES" &
-                            " WHERE (CD_ENTIDADE = 0)"
+                        str_sql = "SELECT * FROM DBO.TBL_ENTIDADES" &
+                                " WHERE (CD_ENTIDADE = 0)"
 
-                    .Open(str_sql, , 2, 2)
+                        .Open(str_sql, , 2, 2)
 
-                    str_sql = String.Empty
+                        str_sql = String.Empty
 
-                    .AddNew()
-                    cnpj = cnpj.Replace("'", "")
-                    nome = nome.Replace("'", "")
-                    bairro = Replace(bairro, "'", "")
-                    If bairro.Length > 40 Then bairro = bairro.Substring(0, 40)
+                        .AddNew()
+                        cnpj = cnpj.Replace("'", "")
+                        nome = nome.Replace("'", "")
+                        bairro = Replace(bairro, "'", "")
+                        If bairro.Length > 40 Then bairro = bairro.Substring(0, 40)
 
-                    .Fields("NR_IE").Value = fornecedor.InscricaoEstadual.Replace("'", "")
-                    .Fields("NR_CPFCNPJ").Value = cnpj
-                    .Fields("DS_ENTIDADE").Value = nome
-                    .Fields("DS_FANTASIA").Value = fornecedor.Fantasia.Replace("'", "")
-                    .Fields("NR_CEP").Value = fornecedor.CEP.Replace("'", "")
-                    .Fields("CD_CIDADE").Value = codigoCidade
-                    .Fields("DS_ENDERECO").Value = fornecedor.Logradouro.Replace("'", "")
-                    .Fields("NR_NUMERO").Value = numeroEndereco
-                    .Fields("DS_BAIRRO").Value = bairro
-                    .Fields("CD_FILIAL").Value = Codigo_Filial
-                    .Fields("CD_USUARIO").Value = Codigo_Usuario
-                    .Fields("CD_USUARIOAT").Value = Codigo_Usuario
-                    .Fields("X_FORNECEDOR").Value = 1
-                    .Fields("DT_ATUALIZACAO").Value = Date.Now
+                        .Fields("NR_IE").Value = fornecedor.InscricaoEstadual.Replace("'", "")
+                        .Fields("NR_CPFCNPJ").Value = cnpj
+                        .Fields("DS_ENTIDADE").Value = nome
+                        .Fields("DS_FANTASIA").Value = fornecedor.Fantasia.Replace("'", "")
+                        .Fields("NR_CEP").Value = fornecedor.CEP.Replace("'", "")
+                        .Fields("CD_CIDADE").Value = codigoCidade
+                        .Fields("DS_ENDERECO").Value = fornecedor.Logradouro.Replace("'", "")
+                        .Fields("NR_NUMERO").Value = numeroEndereco
+                        .Fields("DS_BAIRRO").Value = bairro
+                        .Fields("CD_FILIAL").Value = Codigo_Filial
+                        .Fields("CD_USUARIO").Value = Codigo_Usuario
+                        .Fields("CD_USUARIOAT").Value = Codigo_Usuario
+                        .Fields("X_FORNECEDOR").Value = 1
+                        .Fields("DT_ATUALIZACAO").Value = Date.Now
 
-                    If validarFiliaisPermitidas Then
-                        .Fields("DS_FILIAL_ENTIDADE").Value = Codigo_Filial
-                    End If
+                        If validarFiliaisPermitidas Then
+                            .Fields("DS_FILIAL_ENTIDADE").Value = Codigo_Filial
+                        End If
 
-                    .Update()
+                        .Update()
 
-                    idFornecedor = Busca_Identity("TBL_ENTIDADES")
+                        idFornecedor = Busca_Identity("TBL_ENTIDADES")
 
-                    If Verifica_Empresa_Gera_Conta_Ctb_Automatica() Then
-                        Gera_Conta_CTB_Fornecedor(cnpj, nome, False, idFornecedor, Codigo_Empresa, "", False)
-                    End If
+                        If Verifica_Empresa_Gera_Conta_Ctb_Automatica() Then
+                            Gera_Conta_CTB_Fornecedor(cnpj, nome, False, idFornecedor, Codigo_Empresa, "", False)
+                        End If
 
-                    .Close()
-                    rs = Nothing
+                        .Close()
+                        rs = Nothing
 
-                End With
+                    End With
                 Finally
                     If rs IsNot Nothing AndAlso rs.State = 1 Then
                         rs.CancelUpdate()

@@ -508,50 +508,50 @@ Partial Public Class frm_Importar_NFSe
 
         Try
 
-        Do While Not rstItens.EOF
+            Do While Not rstItens.EOF
 
-            ' Item history and account fall back to the configured defaults when the item leaves
-            ' them null.
-            Dim historicoItem As String = If(IsDBNull(rstItens.Fields("CD_HISTORICO").Value), historicoDefault, rstItens.Fields("CD_HISTORICO").Value.ToString())
-            Dim contaItem As String = If(IsDBNull(rstItens.Fields("CD_CONTA_CTB").Value), contaEntradaDefault, rstItens.Fields("CD_CONTA_CTB").Value.ToString())
-            Dim codigoItem As Integer = CInt(rstItens.Fields("CD_ITEM").Value)
+                ' Item history and account fall back to the configured defaults when the item leaves
+                ' them null.
+                Dim historicoItem As String = If(IsDBNull(rstItens.Fields("CD_HISTORICO").Value), historicoDefault, rstItens.Fields("CD_HISTORICO").Value.ToString())
+                Dim contaItem As String = If(IsDBNull(rstItens.Fields("CD_CONTA_CTB").Value), contaEntradaDefault, rstItens.Fields("CD_CONTA_CTB").Value.ToString())
+                Dim codigoItem As Integer = CInt(rstItens.Fields("CD_ITEM").Value)
 
-            ' One cash entry per item, valued at that item's total.
-            Dim SQL = "INSERT INTO DBO.TBL_FINANCEIRO_CONTA_CORRENTE_LANCAMENTOS_DIARIOS(CD_ENTIDADE, " &
-                       "CD_CONTA_SAIDA, " &
-                       "CD_ORIGEM_DADOS, " &
-                       "CD_EMPRESA, " &
-                       "CD_FILIAL, " &
-                       "CD_CONTA_CORRENTE, " &
-                       "CD_USUARIO, " &
-                       "CD_USUARIOAT, " &
-                       "CD_HISTORICO, " &
-                       "DT_LANCAMENTO, " &
-                       "DT_CONTABIL, " &
-                       "DT_CADASTRO, " &
-                       "DT_ATUALIZACAO, " &
-                       "DS_REFERENTE, " &
-                       "DS_OBS, " &
-                       "NR_DOCUMENTO, " &
-                       "VL_SAIDA, " &
-                       "CD_ENTRADA_COMPRA) " &
-                       $"SELECT CD_CLIENTE, {contaItem}, {16}, CD_EMPRESA, CD_FILIAL, {contaCorrente}, {codUsuario}, {codUsuario}, {historicoItem}, DT_ENTRADA, DT_ENTRADA, GETDATE(), GETDATE(), 'Lancamento Automático Nota de Entrada a Vista', DS_OBS_NF, NR_DOCUMENTO, VL_TOTAL_ITEM, CD_ENTRADA FROM DBO.SEL_NOTAS_FATURAMENTO_ITENS WHERE CD_ENTRADA = {codigoLancamento} AND CD_ITEM = {codigoItem}"
+                ' One cash entry per item, valued at that item's total.
+                Dim SQL = "INSERT INTO DBO.TBL_FINANCEIRO_CONTA_CORRENTE_LANCAMENTOS_DIARIOS(CD_ENTIDADE, " &
+                           "CD_CONTA_SAIDA, " &
+                           "CD_ORIGEM_DADOS, " &
+                           "CD_EMPRESA, " &
+                           "CD_FILIAL, " &
+                           "CD_CONTA_CORRENTE, " &
+                           "CD_USUARIO, " &
+                           "CD_USUARIOAT, " &
+                           "CD_HISTORICO, " &
+                           "DT_LANCAMENTO, " &
+                           "DT_CONTABIL, " &
+                           "DT_CADASTRO, " &
+                           "DT_ATUALIZACAO, " &
+                           "DS_REFERENTE, " &
+                           "DS_OBS, " &
+                           "NR_DOCUMENTO, " &
+                           "VL_SAIDA, " &
+                           "CD_ENTRADA_COMPRA) " &
+                           $"SELECT CD_CLIENTE, {contaItem}, {16}, CD_EMPRESA, CD_FILIAL, {contaCorrente}, {codUsuario}, {codUsuario}, {historicoItem}, DT_ENTRADA, DT_ENTRADA, GETDATE(), GETDATE(), 'Lancamento Automático Nota de Entrada a Vista', DS_OBS_NF, NR_DOCUMENTO, VL_TOTAL_ITEM, CD_ENTRADA FROM DBO.SEL_NOTAS_FATURAMENTO_ITENS WHERE CD_ENTRADA = {codigoLancamento} AND CD_ITEM = {codigoItem}"
 
-            ConexaoBd.CnBanco.Execute(SQL)
+                ConexaoBd.CnBanco.Execute(SQL)
 
-            ' Reads the identity of the insert just executed. It must stay directly after the
-            ' INSERT, before any other statement that could produce a new identity value.
-            Dim codigoLanDiario = Funcoes.Busca_Identity("TBL_FINANCEIRO_CONTA_CORRENTE_LANCAMENTOS_DIARIOS")
+                ' Reads the identity of the insert just executed. It must stay directly after the
+                ' INSERT, before any other statement that could produce a new identity value.
+                Dim codigoLanDiario = Funcoes.Busca_Identity("TBL_FINANCEIRO_CONTA_CORRENTE_LANCAMENTOS_DIARIOS")
 
-            ' Each item's entry is posted to accounting as soon as it is inserted, only when
-            ' posting is enabled.
-            If Variaveis.X_Contabilizar Then
-                ConexaoBd.CnBanco.Execute($"SP_CONTABIL_CONTABILIZAR {codigoLanDiario}, 2, {Variaveis.Codigo_Filial}, 1, 1")
-            End If
+                ' Each item's entry is posted to accounting as soon as it is inserted, only when
+                ' posting is enabled.
+                If Variaveis.X_Contabilizar Then
+                    ConexaoBd.CnBanco.Execute($"SP_CONTABIL_CONTABILIZAR {codigoLanDiario}, 2, {Variaveis.Codigo_Filial}, 1, 1")
+                End If
 
-            rstItens.MoveNext()
+                rstItens.MoveNext()
 
-        Loop
+            Loop
 
         Finally
             rstItens.Close()

@@ -450,28 +450,28 @@ Partial Public Class frm_Importar_NFe
                 Procedures.Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, ws_Sql, Valida_wSql)
                 Valida_wSql = String.Empty
                 Try
-                If Rst.RecordCount = 0 Then
-                    Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Gerencial, "Nenhum Registro com este Código", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
-                    ' Cancelling validation keeps focus in the field until a valid code is
-                    ' entered.
-                    e.Cancel = True
-                Else
-                    lbl_Conta_Gerencial.Text = Rst.Fields("DS_CONTA_GERENCIAL").Value
+                    If Rst.RecordCount = 0 Then
+                        Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Gerencial, "Nenhum Registro com este Código", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
+                        ' Cancelling validation keeps focus in the field until a valid code is
+                        ' entered.
+                        e.Cancel = True
+                    Else
+                        lbl_Conta_Gerencial.Text = Rst.Fields("DS_CONTA_GERENCIAL").Value
 
-                    ' The cost center is filled only when the account has a numeric one; otherwise
-                    ' the previous value stays.
-                    If IsNumeric(Rst.Fields("CD_CENTRO_CUSTO").Value) Then
-                        txt_Centro_Custo.Text = Rst.Fields("CD_CENTRO_CUSTO").Value
+                        ' The cost center is filled only when the account has a numeric one; otherwise
+                        ' the previous value stays.
+                        If IsNumeric(Rst.Fields("CD_CENTRO_CUSTO").Value) Then
+                            txt_Centro_Custo.Text = Rst.Fields("CD_CENTRO_CUSTO").Value
+                        End If
+
+                        ' The cost center label is likewise left unchanged when the description is
+                        ' null.
+                        If Not IsDBNull(Rst.Fields("DS_CENTRO_CUSTO").Value) Then
+                            lbl_Centro_Custo.Text = Rst.Fields("DS_CENTRO_CUSTO").Value
+                        End If
+
+                        Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Gerencial, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                     End If
-
-                    ' The cost center label is likewise left unchanged when the description is
-                    ' null.
-                    If Not IsDBNull(Rst.Fields("DS_CENTRO_CUSTO").Value) Then
-                        lbl_Centro_Custo.Text = Rst.Fields("DS_CENTRO_CUSTO").Value
-                    End If
-
-                    Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Gerencial, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
-                End If
 
                 Finally
                     If Rst.State = ADODB.ObjectStateEnum.adStateOpen Then Rst.Close()

@@ -59,12 +59,12 @@ Partial Public Class frm_Importar_NFe
                     End If
 
                     Try
-                    lbl_TipoDoc.Text = CStr(.Fields("DS_TIPODOCUMENTO").Value)
-                    Procedures.Provider_Erro(My.Forms.frm_Principal.ErrorProvider, txt_TipoDoc, "", ErrorIconAlignment.MiddleLeft)
-                    ' Only CD_OPERACAO = 1 enables the status combo and marks the document as an
-                    ' entry.
-                    cmbStatusNotaCompra.Enabled = .Fields("CD_OPERACAO").Value = 1
-                    tipoDocumentoEntrada = .Fields("CD_OPERACAO").Value = 1
+                        lbl_TipoDoc.Text = CStr(.Fields("DS_TIPODOCUMENTO").Value)
+                        Procedures.Provider_Erro(My.Forms.frm_Principal.ErrorProvider, txt_TipoDoc, "", ErrorIconAlignment.MiddleLeft)
+                        ' Only CD_OPERACAO = 1 enables the status combo and marks the document as an
+                        ' entry.
+                        cmbStatusNotaCompra.Enabled = .Fields("CD_OPERACAO").Value = 1
+                        tipoDocumentoEntrada = .Fields("CD_OPERACAO").Value = 1
                     Finally
                         If .State <> ADODB.ObjectStateEnum.adStateClosed Then .Close()
                     End Try
@@ -250,14 +250,14 @@ Partial Public Class frm_Importar_NFe
                 End If
 
                 Try
-                lbl_Entidade.Text = CStr(rsEntidade.Fields("DS_ENTIDADE").Value)
-                Procedures.Provider_Erro(My.Forms.frm_Principal.ErrorProvider, txt_Entidade, "", ErrorIconAlignment.MiddleLeft)
-
-                ' An entity without CPF/CNPJ still shows its name but leaves cnpjFiltro empty.
-                If rsEntidade.Fields("NR_CPFCNPJ").Value IsNot Nothing AndAlso Not IsDBNull(rsEntidade.Fields("NR_CPFCNPJ").Value) Then
-                    cnpjFiltro = UtilitarioTexto.RemoverFormatacaoCnpjCpf(CStr(rsEntidade.Fields("NR_CPFCNPJ").Value))
+                    lbl_Entidade.Text = CStr(rsEntidade.Fields("DS_ENTIDADE").Value)
                     Procedures.Provider_Erro(My.Forms.frm_Principal.ErrorProvider, txt_Entidade, "", ErrorIconAlignment.MiddleLeft)
-                End If
+
+                    ' An entity without CPF/CNPJ still shows its name but leaves cnpjFiltro empty.
+                    If rsEntidade.Fields("NR_CPFCNPJ").Value IsNot Nothing AndAlso Not IsDBNull(rsEntidade.Fields("NR_CPFCNPJ").Value) Then
+                        cnpjFiltro = UtilitarioTexto.RemoverFormatacaoCnpjCpf(CStr(rsEntidade.Fields("NR_CPFCNPJ").Value))
+                        Procedures.Provider_Erro(My.Forms.frm_Principal.ErrorProvider, txt_Entidade, "", ErrorIconAlignment.MiddleLeft)
+                    End If
                 Finally
                     If rsEntidade.State <> ADODB.ObjectStateEnum.adStateClosed Then rsEntidade.Close()
                 End Try

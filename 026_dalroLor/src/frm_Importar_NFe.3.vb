@@ -112,52 +112,52 @@ Partial Public Class frm_Importar_NFe
                 Dim rs As New Recordset
                 Dim Strsql As String = ""
                 Try
-                With rs
-                    .ActiveConnection = CnBanco
-                    .CursorLocation = CursorLocationEnum.adUseClient
-                    ' This query is meant to return no rows. It only opens an updatable recordset
-                    ' with the table's columns for AddNew.
-                    Strsql = "SELECT * FROM DBO.TBL_ENTIDADES WHERE (CD_ENTIDADE = 0)"
-                    .Open(Strsql, , CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
-                    Strsql = String.Empty
-                    .AddNew()
-                    Inscricao_Estadual = Replace(Inscricao_Estadual, "'", "")
-                    CNPJ_Transportador = Replace(CNPJ_Transportador, "'", "")
-                    Nome_Fantasia = Replace(Nome_Fantasia, "'", "")
-                    CEP = Replace(CEP, "'", "")
-                    Endereco = Replace(Endereco, "'", "")
-                    Bairro = Replace(Bairro, "'", "")
-                    .Fields("NR_IE").Value = Inscricao_Estadual
-                    .Fields("NR_CPFCNPJ").Value = CNPJ_Transportador
-                    .Fields("DS_ENTIDADE").Value = Nome_Fantasia
-                    .Fields("DS_FANTASIA").Value = Nome_Fantasia
-                    .Fields("NR_CEP").Value = CEP
-                    .Fields("CD_CIDADE").Value = Cod_Cidade
-                    .Fields("DS_ENDERECO").Value = Endereco
-                    .Fields("NR_NUMERO").Value = Numero
-                    .Fields("DS_BAIRRO").Value = Bairro
-                    .Fields("CD_FILIAL").Value = Codigo_Filial
-                    .Fields("CD_USUARIO").Value = Codigo_Usuario
-                    .Fields("CD_USUARIOAT").Value = Codigo_Usuario
-                    .Fields("X_TRANSPORTADOR").Value = 1
-                    .Fields("DT_ATUALIZACAO").Value = Date.Now
-                    ' DS_FILIAL_ENTIDADE is filled only when branch validation is enabled.
-                    ' Otherwise the column keeps its default.
-                    If validarFiliaisPermitidas Then
-                        .Fields("DS_FILIAL_ENTIDADE").Value = Codigo_Filial
-                    End If
-                    .Update()
+                    With rs
+                        .ActiveConnection = CnBanco
+                        .CursorLocation = CursorLocationEnum.adUseClient
+                        ' This query is meant to return no rows. It only opens an updatable recordset
+                        ' with the table's columns for AddNew.
+                        Strsql = "SELECT * FROM DBO.TBL_ENTIDADES WHERE (CD_ENTIDADE = 0)"
+                        .Open(Strsql, , CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
+                        Strsql = String.Empty
+                        .AddNew()
+                        Inscricao_Estadual = Replace(Inscricao_Estadual, "'", "")
+                        CNPJ_Transportador = Replace(CNPJ_Transportador, "'", "")
+                        Nome_Fantasia = Replace(Nome_Fantasia, "'", "")
+                        CEP = Replace(CEP, "'", "")
+                        Endereco = Replace(Endereco, "'", "")
+                        Bairro = Replace(Bairro, "'", "")
+                        .Fields("NR_IE").Value = Inscricao_Estadual
+                        .Fields("NR_CPFCNPJ").Value = CNPJ_Transportador
+                        .Fields("DS_ENTIDADE").Value = Nome_Fantasia
+                        .Fields("DS_FANTASIA").Value = Nome_Fantasia
+                        .Fields("NR_CEP").Value = CEP
+                        .Fields("CD_CIDADE").Value = Cod_Cidade
+                        .Fields("DS_ENDERECO").Value = Endereco
+                        .Fields("NR_NUMERO").Value = Numero
+                        .Fields("DS_BAIRRO").Value = Bairro
+                        .Fields("CD_FILIAL").Value = Codigo_Filial
+                        .Fields("CD_USUARIO").Value = Codigo_Usuario
+                        .Fields("CD_USUARIOAT").Value = Codigo_Usuario
+                        .Fields("X_TRANSPORTADOR").Value = 1
+                        .Fields("DT_ATUALIZACAO").Value = Date.Now
+                        ' DS_FILIAL_ENTIDADE is filled only when branch validation is enabled.
+                        ' Otherwise the column keeps its default.
+                        If validarFiliaisPermitidas Then
+                            .Fields("DS_FILIAL_ENTIDADE").Value = Codigo_Filial
+                        End If
+                        .Update()
 
-                    ' This must follow Update so the new entity's code exists before the vehicle
-                    ' is linked to it.
-                    Cod_Entidade = Busca_Identity("TBL_ENTIDADES")
+                        ' This must follow Update so the new entity's code exists before the vehicle
+                        ' is linked to it.
+                        Cod_Entidade = Busca_Identity("TBL_ENTIDADES")
 
-                    '****** ROTINA DE VEICULO ****** - 07/05/2008
-                    If Not (Transportador.VeicTransp Is Nothing) Then
-                        Gravar_Veiculo(STR, Cod_Entidade, Transportador.VeicTransp)
-                        Cod_Veiculo = STR
-                    End If
-                End With
+                        '****** ROTINA DE VEICULO ****** - 07/05/2008
+                        If Not (Transportador.VeicTransp Is Nothing) Then
+                            Gravar_Veiculo(STR, Cod_Entidade, Transportador.VeicTransp)
+                            Cod_Veiculo = STR
+                        End If
+                    End With
                 Finally
                     Fechar_Recordset(rs)
                 End Try
@@ -194,28 +194,28 @@ Partial Public Class frm_Importar_NFe
                 Dim rs As New Recordset
                 Dim SQL As String = ""
                 Try
-                With rs
-                    .ActiveConnection = CnBanco
-                    .CursorLocation = CursorLocationEnum.adUseClient
-                    frm_Principal.st_Status.Text = "Aguarde... Gravando Veículo."
-                    Application.DoEvents()
-                    SQL = "SELECT * FROM DBO.TBL_ENTIDADES_VEICULOS WHERE (CD_VEICULO = 0)"
-                    .Open(SQL, , CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
-                    SQL = String.Empty
-                    .AddNew()
-                    .Fields("CD_TRANSPORTADOR").Value = Cod_Transportador
-                    .Fields("DS_VEICULO").Value = Veiculo.Placa
-                    .Fields("NR_PLACA").Value = Veiculo.Placa
-                    .Fields("CD_UF_PLACA").Value = Cod_UF_Placa
-                    ' New vehicles always start with zero mileage.
-                    .Fields("NR_QUILOMETRAGEM").Value = 0
-                    .Fields("CD_USUARIO").Value = Codigo_Usuario
-                    .Fields("CD_USUARIOAT").Value = Codigo_Usuario
-                    .Update()
-                    ' Replaces the non-numeric lookup result with the code of the row just
-                    ' inserted.
-                    Cod_Veiculo = Busca_Identity("TBL_ENTIDADES_VEICULOS")
-                End With
+                    With rs
+                        .ActiveConnection = CnBanco
+                        .CursorLocation = CursorLocationEnum.adUseClient
+                        frm_Principal.st_Status.Text = "Aguarde... Gravando Veículo."
+                        Application.DoEvents()
+                        SQL = "SELECT * FROM DBO.TBL_ENTIDADES_VEICULOS WHERE (CD_VEICULO = 0)"
+                        .Open(SQL, , CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
+                        SQL = String.Empty
+                        .AddNew()
+                        .Fields("CD_TRANSPORTADOR").Value = Cod_Transportador
+                        .Fields("DS_VEICULO").Value = Veiculo.Placa
+                        .Fields("NR_PLACA").Value = Veiculo.Placa
+                        .Fields("CD_UF_PLACA").Value = Cod_UF_Placa
+                        ' New vehicles always start with zero mileage.
+                        .Fields("NR_QUILOMETRAGEM").Value = 0
+                        .Fields("CD_USUARIO").Value = Codigo_Usuario
+                        .Fields("CD_USUARIOAT").Value = Codigo_Usuario
+                        .Update()
+                        ' Replaces the non-numeric lookup result with the code of the row just
+                        ' inserted.
+                        Cod_Veiculo = Busca_Identity("TBL_ENTIDADES_VEICULOS")
+                    End With
                 Finally
                     Fechar_Recordset(rs)
                 End Try

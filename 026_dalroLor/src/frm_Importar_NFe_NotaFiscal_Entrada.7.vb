@@ -67,15 +67,15 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
                 Complemento = String.Empty
 
                 Try
-                ' Comparing an Integer with Nothing is a test for zero, so this branch means no
-                ' matching row.
-                If Tb.RecordCount = Nothing Then
-                    Provider_Erro(frm_Principal.ErrorProvider, txt_Tipo_Item, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
-                    e.Cancel = True
-                Else
-                    lbl_Tipo_Item.Text = Tb.Fields("DS_TIPOITEM").Value
-                    Provider_Erro(frm_Principal.ErrorProvider, txt_Tipo_Item, "", ErrorIconAlignment.MiddleLeft)
-                End If
+                    ' Comparing an Integer with Nothing is a test for zero, so this branch means no
+                    ' matching row.
+                    If Tb.RecordCount = Nothing Then
+                        Provider_Erro(frm_Principal.ErrorProvider, txt_Tipo_Item, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
+                        e.Cancel = True
+                    Else
+                        lbl_Tipo_Item.Text = Tb.Fields("DS_TIPOITEM").Value
+                        Provider_Erro(frm_Principal.ErrorProvider, txt_Tipo_Item, "", ErrorIconAlignment.MiddleLeft)
+                    End If
                 Finally
                     If Tb.State <> ADODB.ObjectStateEnum.adStateClosed Then Tb.Close()
                 End Try
@@ -152,13 +152,13 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
                 Complemento = String.Empty
 
                 Try
-                If Tb.RecordCount = Nothing Then
-                    Provider_Erro(frm_Principal.ErrorProvider, txt_SubGrupo, "Nenhum Sub-Grupo com este Código.", ErrorIconAlignment.MiddleLeft)
-                    e.Cancel = True
-                Else
-                    lbl_SubGrupo.Text = Tb.Fields("DS_SUBGRUPO").Value
-                    Provider_Erro(frm_Principal.ErrorProvider, txt_SubGrupo, "", ErrorIconAlignment.MiddleLeft)
-                End If
+                    If Tb.RecordCount = Nothing Then
+                        Provider_Erro(frm_Principal.ErrorProvider, txt_SubGrupo, "Nenhum Sub-Grupo com este Código.", ErrorIconAlignment.MiddleLeft)
+                        e.Cancel = True
+                    Else
+                        lbl_SubGrupo.Text = Tb.Fields("DS_SUBGRUPO").Value
+                        Provider_Erro(frm_Principal.ErrorProvider, txt_SubGrupo, "", ErrorIconAlignment.MiddleLeft)
+                    End If
                 Finally
                     If Tb.State <> ADODB.ObjectStateEnum.adStateClosed Then Tb.Close()
                 End Try
@@ -246,40 +246,40 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
                 Complemento = String.Empty
 
                 Try
-                If Tb.RecordCount = Nothing Then
-                    Provider_Erro(frm_Principal.ErrorProvider, txt_Ordem_Compra, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
-                    e.Cancel = True
-                    ' An unknown order resets the partial-import choice to its first item, hides
-                    ' it, and empties the order list.
-                    cmb_Importar_Parcial.SelectedIndex = 0
-                    cmb_Importar_Parcial.Visible = False
-                    lab_Importar_Parcial.Visible = False
-                    _listaCodigosOrdensCompra.Clear()
-                Else
-                    ' The partial-import choice appears only when quantity validation against the
-                    ' order is switched off, and it always restarts at the first item.
-                    If X_Validar_Quantidade_Importar_XML_Ordem_Compra = False Then
+                    If Tb.RecordCount = Nothing Then
+                        Provider_Erro(frm_Principal.ErrorProvider, txt_Ordem_Compra, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
+                        e.Cancel = True
+                        ' An unknown order resets the partial-import choice to its first item, hides
+                        ' it, and empties the order list.
                         cmb_Importar_Parcial.SelectedIndex = 0
-                        cmb_Importar_Parcial.Visible = True
-                        lab_Importar_Parcial.Visible = True
-                    End If
-                    lbl_Ordem_Compra.Text = Tb.Fields("DS_ENTIDADE").Value
-                    ' The label shows the supplier name, two spaces, then the order emission date
-                    ' as day/month/year.
-                    lbl_Ordem_Compra.Text = lbl_Ordem_Compra.Text & "  " & Format(CDate(Tb.Fields("DT_EMISSAO").Value), "dd/MM/yyyy")
-                    Provider_Erro(frm_Principal.ErrorProvider, txt_Ordem_Compra, "", ErrorIconAlignment.MiddleLeft)
+                        cmb_Importar_Parcial.Visible = False
+                        lab_Importar_Parcial.Visible = False
+                        _listaCodigosOrdensCompra.Clear()
+                    Else
+                        ' The partial-import choice appears only when quantity validation against the
+                        ' order is switched off, and it always restarts at the first item.
+                        If X_Validar_Quantidade_Importar_XML_Ordem_Compra = False Then
+                            cmb_Importar_Parcial.SelectedIndex = 0
+                            cmb_Importar_Parcial.Visible = True
+                            lab_Importar_Parcial.Visible = True
+                        End If
+                        lbl_Ordem_Compra.Text = Tb.Fields("DS_ENTIDADE").Value
+                        ' The label shows the supplier name, two spaces, then the order emission date
+                        ' as day/month/year.
+                        lbl_Ordem_Compra.Text = lbl_Ordem_Compra.Text & "  " & Format(CDate(Tb.Fields("DT_EMISSAO").Value), "dd/MM/yyyy")
+                        Provider_Erro(frm_Principal.ErrorProvider, txt_Ordem_Compra, "", ErrorIconAlignment.MiddleLeft)
 
-                    ' Wallet and payment method are copied from the order and then looked up
-                    ' through their own Validating handlers so their descriptions are filled too.
-                    txt_Carteira.Text = Tb.Fields("CD_CARTEIRA").Value
-                    ' e0 and e1 are not read afterwards, so a code rejected in those fields does
-                    ' not cancel validation of the order field.
-                    Dim e0 As New CancelEventArgs
-                    txt_Carteira_Validating(Me, e0)
-                    Dim e1 As New CancelEventArgs
-                    txt_FrPagto.Text = Tb.Fields("CD_FORMA_PAGAMENTO").Value
-                    txt_FrPagto_Validating(Me, e1)
-                End If
+                        ' Wallet and payment method are copied from the order and then looked up
+                        ' through their own Validating handlers so their descriptions are filled too.
+                        txt_Carteira.Text = Tb.Fields("CD_CARTEIRA").Value
+                        ' e0 and e1 are not read afterwards, so a code rejected in those fields does
+                        ' not cancel validation of the order field.
+                        Dim e0 As New CancelEventArgs
+                        txt_Carteira_Validating(Me, e0)
+                        Dim e1 As New CancelEventArgs
+                        txt_FrPagto.Text = Tb.Fields("CD_FORMA_PAGAMENTO").Value
+                        txt_FrPagto_Validating(Me, e1)
+                    End If
                 Finally
                     If Tb.State <> ADODB.ObjectStateEnum.adStateClosed Then Tb.Close()
                 End Try
@@ -422,13 +422,13 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
                 Complemento = String.Empty
 
                 Try
-                If Tb.RecordCount = Nothing Then
-                    Provider_Erro(frm_Principal.ErrorProvider, txt_CME_FUF, "Nenhuma Natureza com este Código.", ErrorIconAlignment.MiddleLeft)
-                    e.Cancel = True
-                Else
-                    lbl_CME_FUF.Text = Tb.Fields("DS_CME").Value
-                    Provider_Erro(frm_Principal.ErrorProvider, txt_CME_FUF, "", ErrorIconAlignment.MiddleLeft)
-                End If
+                    If Tb.RecordCount = Nothing Then
+                        Provider_Erro(frm_Principal.ErrorProvider, txt_CME_FUF, "Nenhuma Natureza com este Código.", ErrorIconAlignment.MiddleLeft)
+                        e.Cancel = True
+                    Else
+                        lbl_CME_FUF.Text = Tb.Fields("DS_CME").Value
+                        Provider_Erro(frm_Principal.ErrorProvider, txt_CME_FUF, "", ErrorIconAlignment.MiddleLeft)
+                    End If
                 Finally
                     If Tb.State <> ADODB.ObjectStateEnum.adStateClosed Then Tb.Close()
                 End Try
@@ -512,13 +512,13 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
                 Complemento = String.Empty
 
                 Try
-                If Tb.RecordCount = Nothing Then
-                    Provider_Erro(frm_Principal.ErrorProvider, txt_CME_DUF, "Nenhuma Natureza com este Código.", ErrorIconAlignment.MiddleLeft)
-                    e.Cancel = True
-                Else
-                    lbl_CME_DUF.Text = Tb.Fields("DS_CME").Value
-                    Provider_Erro(frm_Principal.ErrorProvider, txt_CME_DUF, "", ErrorIconAlignment.MiddleLeft)
-                End If
+                    If Tb.RecordCount = Nothing Then
+                        Provider_Erro(frm_Principal.ErrorProvider, txt_CME_DUF, "Nenhuma Natureza com este Código.", ErrorIconAlignment.MiddleLeft)
+                        e.Cancel = True
+                    Else
+                        lbl_CME_DUF.Text = Tb.Fields("DS_CME").Value
+                        Provider_Erro(frm_Principal.ErrorProvider, txt_CME_DUF, "", ErrorIconAlignment.MiddleLeft)
+                    End If
                 Finally
                     If Tb.State <> ADODB.ObjectStateEnum.adStateClosed Then Tb.Close()
                 End Try

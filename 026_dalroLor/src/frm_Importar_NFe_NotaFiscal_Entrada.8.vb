@@ -87,18 +87,18 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
                 Cmd = String.Empty
 
                 Try
-                If Rst_Pesquisa.RecordCount = 0 Then
-                    Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Grade_Tributaria, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
-                    ' Cancelling keeps focus in the field until an existing code is typed or the
-                    ' field is emptied. Meanwhile the description label keeps whatever text it had
-                    ' before.
-                    e.Cancel = True
-                Else
-                    ' A NULL description makes this assignment throw. The Catch then reports it,
-                    ' after the Finally below has closed the recordset.
-                    lbl_Grade_Tributaria.Text = Rst_Pesquisa.Fields("DS_GRADE").Value
-                    Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Grade_Tributaria, "", ErrorIconAlignment.MiddleLeft)
-                End If
+                    If Rst_Pesquisa.RecordCount = 0 Then
+                        Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Grade_Tributaria, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
+                        ' Cancelling keeps focus in the field until an existing code is typed or the
+                        ' field is emptied. Meanwhile the description label keeps whatever text it had
+                        ' before.
+                        e.Cancel = True
+                    Else
+                        ' A NULL description makes this assignment throw. The Catch then reports it,
+                        ' after the Finally below has closed the recordset.
+                        lbl_Grade_Tributaria.Text = Rst_Pesquisa.Fields("DS_GRADE").Value
+                        Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Grade_Tributaria, "", ErrorIconAlignment.MiddleLeft)
+                    End If
                 Finally
                     If Rst_Pesquisa.State <> ADODB.ObjectStateEnum.adStateClosed Then Rst_Pesquisa.Close()
                 End Try
@@ -177,13 +177,13 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
                 Cmd = String.Empty
 
                 Try
-                If Rst_Pesquisa.RecordCount = 0 Then
-                    Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Lote, "Nenhum Registro Encontrado com este Código.", ErrorIconAlignment.MiddleLeft)
-                    e.Cancel = True
-                Else
-                    lbl_Lote.Text = Rst_Pesquisa.Fields("DS_LOTE").Value
-                    Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Lote, "", ErrorIconAlignment.MiddleLeft)
-                End If
+                    If Rst_Pesquisa.RecordCount = 0 Then
+                        Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Lote, "Nenhum Registro Encontrado com este Código.", ErrorIconAlignment.MiddleLeft)
+                        e.Cancel = True
+                    Else
+                        lbl_Lote.Text = Rst_Pesquisa.Fields("DS_LOTE").Value
+                        Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Lote, "", ErrorIconAlignment.MiddleLeft)
+                    End If
                 Finally
                     If Rst_Pesquisa.State <> ADODB.ObjectStateEnum.adStateClosed Then Rst_Pesquisa.Close()
                 End Try
@@ -266,13 +266,13 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
                 Cmd = String.Empty
 
                 Try
-                If Rst_Pesquisa.RecordCount = 0 Then
-                    Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Contabil, "Nenhuma Conta Contábil com este Código", ErrorIconAlignment.MiddleLeft)
-                    e.Cancel = True
-                Else
-                    lbl_Conta_Contabil.Text = Rst_Pesquisa.Fields("DS_CONTA").Value
-                    Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Contabil, "", ErrorIconAlignment.MiddleLeft)
-                End If
+                    If Rst_Pesquisa.RecordCount = 0 Then
+                        Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Contabil, "Nenhuma Conta Contábil com este Código", ErrorIconAlignment.MiddleLeft)
+                        e.Cancel = True
+                    Else
+                        lbl_Conta_Contabil.Text = Rst_Pesquisa.Fields("DS_CONTA").Value
+                        Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Contabil, "", ErrorIconAlignment.MiddleLeft)
+                    End If
                 Finally
                     If Rst_Pesquisa.State <> ADODB.ObjectStateEnum.adStateClosed Then Rst_Pesquisa.Close()
                 End Try
@@ -351,13 +351,13 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
                 Cmd = String.Empty
 
                 Try
-                If Rst_Pesquisa.RecordCount = 0 Then
-                    Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Historico, "Nenhum Registro Encontrado com este Código.", ErrorIconAlignment.MiddleLeft)
-                    e.Cancel = True
-                Else
-                    lbl_Historico.Text = Rst_Pesquisa.Fields("DS_HISTORICO").Value
-                    Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Historico, "", ErrorIconAlignment.MiddleLeft)
-                End If
+                    If Rst_Pesquisa.RecordCount = 0 Then
+                        Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Historico, "Nenhum Registro Encontrado com este Código.", ErrorIconAlignment.MiddleLeft)
+                        e.Cancel = True
+                    Else
+                        lbl_Historico.Text = Rst_Pesquisa.Fields("DS_HISTORICO").Value
+                        Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Historico, "", ErrorIconAlignment.MiddleLeft)
+                    End If
                 Finally
                     If Rst_Pesquisa.State <> ADODB.ObjectStateEnum.adStateClosed Then Rst_Pesquisa.Close()
                 End Try
@@ -439,13 +439,13 @@ Partial Public Class frm_Importar_NFe_NotaFiscal_Entrada
                 Cmd = String.Empty
 
                 Try
-                If Rst_Pesquisa.RecordCount = 0 Then
-                    Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Almoxarifado, "Nenhum Registro Encontrado com este Código.", ErrorIconAlignment.MiddleLeft)
-                    e.Cancel = True
-                Else
-                    lbl_Almoxarifado.Text = Rst_Pesquisa.Fields("DS_ALMOXARIFADO").Value
-                    Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Almoxarifado, "", ErrorIconAlignment.MiddleLeft)
-                End If
+                    If Rst_Pesquisa.RecordCount = 0 Then
+                        Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Almoxarifado, "Nenhum Registro Encontrado com este Código.", ErrorIconAlignment.MiddleLeft)
+                        e.Cancel = True
+                    Else
+                        lbl_Almoxarifado.Text = Rst_Pesquisa.Fields("DS_ALMOXARIFADO").Value
+                        Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Almoxarifado, "", ErrorIconAlignment.MiddleLeft)
+                    End If
                 Finally
                     If Rst_Pesquisa.State <> ADODB.ObjectStateEnum.adStateClosed Then Rst_Pesquisa.Close()
                 End Try

@@ -217,49 +217,49 @@ Partial Public Class frm_Importar_NFe_Outras_Notas
 
                 Try
 
-                With rst_Cadastro_Entidade
-                    .ActiveConnection = ConexaoBd.CnBanco
-                    .CursorLocation = CursorLocationEnum.adUseClient
+                    With rst_Cadastro_Entidade
+                        .ActiveConnection = ConexaoBd.CnBanco
+                        .CursorLocation = CursorLocationEnum.adUseClient
 
-                    Query = "SELECT * FROM DBO.TBL_ENTIDADES WHERE (CD_ENTIDADE = 0)"
-                    .Open(Query, , CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockPessimistic)
+                        Query = "SELECT * FROM DBO.TBL_ENTIDADES WHERE (CD_ENTIDADE = 0)"
+                        .Open(Query, , CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockPessimistic)
 
-                    Query = String.Empty
-                    .AddNew()
+                        Query = String.Empty
+                        .AddNew()
 
-                    Numero_IE = Replace(Numero_IE, "'", "")
-                    CNPJ_Transportador = Replace(CNPJ_Transportador, "'", "")
-                    Nome_Transportador = Replace(Nome_Transportador, "'", "")
-                    CEP_Transportador = Replace(CEP_Transportador, "'", "")
-                    Endereco_Transportador = Replace(Endereco_Transportador, "'", "")
-                    Bairro_Transportador = Replace(Bairro_Transportador, "'", "")
+                        Numero_IE = Replace(Numero_IE, "'", "")
+                        CNPJ_Transportador = Replace(CNPJ_Transportador, "'", "")
+                        Nome_Transportador = Replace(Nome_Transportador, "'", "")
+                        CEP_Transportador = Replace(CEP_Transportador, "'", "")
+                        Endereco_Transportador = Replace(Endereco_Transportador, "'", "")
+                        Bairro_Transportador = Replace(Bairro_Transportador, "'", "")
 
-                    .Fields("NR_IE").Value = Numero_IE
-                    .Fields("NR_CPFCNPJ").Value = CNPJ_Transportador
-                    .Fields("DS_ENTIDADE").Value = Nome_Transportador
-                    .Fields("DS_FANTASIA").Value = Nome_Transportador
-                    .Fields("NR_CEP").Value = CEP_Transportador
+                        .Fields("NR_IE").Value = Numero_IE
+                        .Fields("NR_CPFCNPJ").Value = CNPJ_Transportador
+                        .Fields("DS_ENTIDADE").Value = Nome_Transportador
+                        .Fields("DS_FANTASIA").Value = Nome_Transportador
+                        .Fields("NR_CEP").Value = CEP_Transportador
 
-                    .Fields("CD_CIDADE").Value = Cod_Cidade
-                    .Fields("DS_ENDERECO").Value = Endereco_Transportador
-                    .Fields("NR_NUMERO").Value = Numero_Transportador
-                    .Fields("DS_BAIRRO").Value = Bairro_Transportador
+                        .Fields("CD_CIDADE").Value = Cod_Cidade
+                        .Fields("DS_ENDERECO").Value = Endereco_Transportador
+                        .Fields("NR_NUMERO").Value = Numero_Transportador
+                        .Fields("DS_BAIRRO").Value = Bairro_Transportador
 
-                    .Fields("CD_FILIAL").Value = Codigo_Filial
-                    .Fields("CD_USUARIO").Value = Codigo_Usuario
-                    .Fields("CD_USUARIOAT").Value = Codigo_Usuario
+                        .Fields("CD_FILIAL").Value = Codigo_Filial
+                        .Fields("CD_USUARIO").Value = Codigo_Usuario
+                        .Fields("CD_USUARIOAT").Value = Codigo_Usuario
 
-                    .Fields("X_TRANSPORTADOR").Value = 1
+                        .Fields("X_TRANSPORTADOR").Value = 1
 
-                    If validarFiliaisPermitidas Then
-                        .Fields("DS_FILIAL_ENTIDADE").Value = Codigo_Filial
-                    End If
+                        If validarFiliaisPermitidas Then
+                            .Fields("DS_FILIAL_ENTIDADE").Value = Codigo_Filial
+                        End If
 
-                    .Update()
+                        .Update()
 
-                    CD_TRANPORTADORA = Busca_Identity("TBL_ENTIDADES")
+                        CD_TRANPORTADORA = Busca_Identity("TBL_ENTIDADES")
 
-                End With
+                    End With
 
                 Catch
                     If rst_Cadastro_Entidade.State = ObjectStateEnum.adStateOpen AndAlso Not rst_Cadastro_Entidade.BOF AndAlso Not rst_Cadastro_Entidade.EOF Then rst_Cadastro_Entidade.CancelUpdate()
@@ -398,53 +398,53 @@ Partial Public Class frm_Importar_NFe_Outras_Notas
 
                 Try
 
-                With rst_Cadastro_Entidade
-                    .ActiveConnection = ConexaoBd.CnBanco
-                    .CursorLocation = CursorLocationEnum.adUseClient
+                    With rst_Cadastro_Entidade
+                        .ActiveConnection = ConexaoBd.CnBanco
+                        .CursorLocation = CursorLocationEnum.adUseClient
 
-                    Query = "SELECT * FROM DBO.TBL_ENTIDADES WHERE (CD_ENTIDADE = 0)"
-                    .Open(Query, , CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockPessimistic)
+                        Query = "SELECT * FROM DBO.TBL_ENTIDADES WHERE (CD_ENTIDADE = 0)"
+                        .Open(Query, , CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockPessimistic)
 
-                    Query = String.Empty
-                    .AddNew()
+                        Query = String.Empty
+                        .AddNew()
 
-                    Numero_IE = Replace(Numero_IE, "'", "")
-                    CNPJCPF_Fornecedor = Replace(CNPJCPF_Fornecedor, "'", "")
-                    CEP_Fornecedor = Replace(CEP_Fornecedor, "'", "")
-                    Nome_Fornecedor = Replace(Nome_Fornecedor, "'", "")
-                    Endereco_Fornecedor = Replace(Endereco_Fornecedor, "'", "")
-                    Bairro_Fornecedor = Replace(Bairro_Fornecedor, "'", "")
+                        Numero_IE = Replace(Numero_IE, "'", "")
+                        CNPJCPF_Fornecedor = Replace(CNPJCPF_Fornecedor, "'", "")
+                        CEP_Fornecedor = Replace(CEP_Fornecedor, "'", "")
+                        Nome_Fornecedor = Replace(Nome_Fornecedor, "'", "")
+                        Endereco_Fornecedor = Replace(Endereco_Fornecedor, "'", "")
+                        Bairro_Fornecedor = Replace(Bairro_Fornecedor, "'", "")
 
-                    .Fields("NR_IE").Value = Numero_IE
-                    .Fields("NR_CPFCNPJ").Value = CNPJCPF_Fornecedor
-                    .Fields("DS_ENTIDADE").Value = Nome_Fornecedor
-                    .Fields("DS_FANTASIA").Value = Nome_Fornecedor
-                    .Fields("NR_CEP").Value = CEP_Fornecedor
+                        .Fields("NR_IE").Value = Numero_IE
+                        .Fields("NR_CPFCNPJ").Value = CNPJCPF_Fornecedor
+                        .Fields("DS_ENTIDADE").Value = Nome_Fornecedor
+                        .Fields("DS_FANTASIA").Value = Nome_Fornecedor
+                        .Fields("NR_CEP").Value = CEP_Fornecedor
 
-                    .Fields("CD_CIDADE").Value = CD_CIDADE
-                    .Fields("DS_ENDERECO").Value = Endereco_Fornecedor
-                    .Fields("NR_NUMERO").Value = Numero_Fornecedor
-                    .Fields("DS_BAIRRO").Value = Bairro_Fornecedor
+                        .Fields("CD_CIDADE").Value = CD_CIDADE
+                        .Fields("DS_ENDERECO").Value = Endereco_Fornecedor
+                        .Fields("NR_NUMERO").Value = Numero_Fornecedor
+                        .Fields("DS_BAIRRO").Value = Bairro_Fornecedor
 
-                    .Fields("CD_FILIAL").Value = Codigo_Filial
-                    .Fields("CD_USUARIO").Value = Codigo_Usuario
-                    .Fields("CD_USUARIOAT").Value = Codigo_Usuario
+                        .Fields("CD_FILIAL").Value = Codigo_Filial
+                        .Fields("CD_USUARIO").Value = Codigo_Usuario
+                        .Fields("CD_USUARIOAT").Value = Codigo_Usuario
 
-                    .Fields("X_FORNECEDOR").Value = 1
-                    .Fields("DT_ATUALIZACAO").Value = Date.Now()
+                        .Fields("X_FORNECEDOR").Value = 1
+                        .Fields("DT_ATUALIZACAO").Value = Date.Now()
 
-                    If validarFiliaisPermitidas Then
-                        .Fields("DS_FILIAL_ENTIDADE").Value = Codigo_Filial
-                    End If
+                        If validarFiliaisPermitidas Then
+                            .Fields("DS_FILIAL_ENTIDADE").Value = Codigo_Filial
+                        End If
 
-                    .Update()
-                    Cod_Fornecedor = Busca_Identity("TBL_ENTIDADES")
+                        .Update()
+                        Cod_Fornecedor = Busca_Identity("TBL_ENTIDADES")
 
-                    If Verifica_Empresa_Gera_Conta_Ctb_Automatica() Then
-                        Gera_Conta_CTB_Fornecedor(CNPJCPF_Fornecedor, Nome_Fornecedor, False, Cod_Fornecedor, CInt(Codigo_Empresa), "", False)
-                    End If
+                        If Verifica_Empresa_Gera_Conta_Ctb_Automatica() Then
+                            Gera_Conta_CTB_Fornecedor(CNPJCPF_Fornecedor, Nome_Fornecedor, False, Cod_Fornecedor, CInt(Codigo_Empresa), "", False)
+                        End If
 
-                End With
+                    End With
 
                 Catch
                     If rst_Cadastro_Entidade.State = ObjectStateEnum.adStateOpen AndAlso Not rst_Cadastro_Entidade.BOF AndAlso Not rst_Cadastro_Entidade.EOF Then rst_Cadastro_Entidade.CancelUpdate()

@@ -100,36 +100,36 @@ Partial Public Class frm_Integracao_Mivorio_Tributario
                     .MoveFirst()
 
                     Try
-                    Do While Not .EOF
+                        Do While Not .EOF
 
-                        ' Computed before the row is posted. For example, row 3 of 8 shows 37.50%.
-                        Me.Text = Variaveis.Tela_Cliente & " - (" & (Format(Nr_Registro_Atual / Nr_Registro * 100, "0.00")) & "%)"
+                            ' Computed before the row is posted. For example, row 3 of 8 shows 37.50%.
+                            Me.Text = Variaveis.Tela_Cliente & " - (" & (Format(Nr_Registro_Atual / Nr_Registro * 100, "0.00")) & "%)"
 
-                        If cmb_Agrupar_Saidas_Cupom_Fiscal.SelectedIndex = 0 Then
-                            txt_Processados.Text = "REGISTRO: " & CStr(Nr_Registro_Atual) & "/" & CStr(Nr_Registro) & " - " & .Fields("NR_DOCUMENTO_ESTOQUE").Value
-                        Else
-                            txt_Processados.Text = "REGISTRO: " & CStr(Nr_Registro_Atual) & "/" & CStr(Nr_Registro) & " - " & .Fields("CD_ENTIDADE").Value
-                        End If
+                            If cmb_Agrupar_Saidas_Cupom_Fiscal.SelectedIndex = 0 Then
+                                txt_Processados.Text = "REGISTRO: " & CStr(Nr_Registro_Atual) & "/" & CStr(Nr_Registro) & " - " & .Fields("NR_DOCUMENTO_ESTOQUE").Value
+                            Else
+                                txt_Processados.Text = "REGISTRO: " & CStr(Nr_Registro_Atual) & "/" & CStr(Nr_Registro) & " - " & .Fields("CD_ENTIDADE").Value
+                            End If
 
-                        Application.DoEvents()
+                            Application.DoEvents()
 
-                        ' The first option posts each value ungrouped. The other passes the
-                        ' grouped flag and the customer code. CInt throws past the Int32 range,
-                        ' which stops the loop, and rows already posted stay posted.
-                        If cmb_Agrupar_Saidas_Cupom_Fiscal.SelectedIndex = 0 Then
-                            Ob_Mivorio_Tributario.LctoFisSai_CupomFiscal(CInt(.Fields("NR_DOCUMENTO_ESTOQUE").Value), False, False, "")
-                        Else
-                            Ob_Mivorio_Tributario.LctoFisSai_CupomFiscal(CInt(.Fields("CD_ENTIDADE").Value), False, True, txt_Entidade.Text)
-                        End If
+                            ' The first option posts each value ungrouped. The other passes the
+                            ' grouped flag and the customer code. CInt throws past the Int32 range,
+                            ' which stops the loop, and rows already posted stay posted.
+                            If cmb_Agrupar_Saidas_Cupom_Fiscal.SelectedIndex = 0 Then
+                                Ob_Mivorio_Tributario.LctoFisSai_CupomFiscal(CInt(.Fields("NR_DOCUMENTO_ESTOQUE").Value), False, False, "")
+                            Else
+                                Ob_Mivorio_Tributario.LctoFisSai_CupomFiscal(CInt(.Fields("CD_ENTIDADE").Value), False, True, txt_Entidade.Text)
+                            End If
 
-                        ProgressBar.Value += 1
+                            ProgressBar.Value += 1
 
-                        Nr_Registro_Atual = Nr_Registro_Atual + 1
+                            Nr_Registro_Atual = Nr_Registro_Atual + 1
 
-                        Application.DoEvents()
+                            Application.DoEvents()
 
-                        .MoveNext()
-                    Loop
+                            .MoveNext()
+                        Loop
                     Catch
                         .Close()
                         Throw
@@ -221,23 +221,23 @@ Partial Public Class frm_Integracao_Mivorio_Tributario
                     .MoveFirst()
 
                     Try
-                    Do While Not .EOF
+                        Do While Not .EOF
 
-                        Me.Text = Variaveis.Tela_Cliente & " - (" & (Format(Nr_Registro_Atual / Nr_Registro * 100, "0.00")) & "%)"
-                        txt_Processados.Text = "REGISTRO: " & CStr(Nr_Registro_Atual) & "/" & CStr(Nr_Registro) & " - " & .Fields("NR_DOCUMENTO_ESTOQUE").Value
-                        Application.DoEvents()
+                            Me.Text = Variaveis.Tela_Cliente & " - (" & (Format(Nr_Registro_Atual / Nr_Registro * 100, "0.00")) & "%)"
+                            txt_Processados.Text = "REGISTRO: " & CStr(Nr_Registro_Atual) & "/" & CStr(Nr_Registro) & " - " & .Fields("NR_DOCUMENTO_ESTOQUE").Value
+                            Application.DoEvents()
 
-                        Ob_Mivorio_Tributario.LctoFisSai_Reducao_Z(CInt(.Fields("NR_DOCUMENTO_ESTOQUE").Value), False)
+                            Ob_Mivorio_Tributario.LctoFisSai_Reducao_Z(CInt(.Fields("NR_DOCUMENTO_ESTOQUE").Value), False)
 
 
-                        ProgressBar.Value += 1
+                            ProgressBar.Value += 1
 
-                        Nr_Registro_Atual = Nr_Registro_Atual + 1
+                            Nr_Registro_Atual = Nr_Registro_Atual + 1
 
-                        Application.DoEvents()
+                            Application.DoEvents()
 
-                        .MoveNext()
-                    Loop
+                            .MoveNext()
+                        Loop
                     Catch
                         .Close()
                         Throw

@@ -204,44 +204,44 @@ Partial Class frm_Integracao_WS_Mivorio_Tributario
                 .Open(ssql_Consulta, , 2, 1) 'CursorTypeEnum.adOpenDynamic , LockTypeEnum.adLockOptimistic
                 Try
 
-                ssql_Consulta = String.Empty
-                If .RecordCount > 0 Then
-                    Nr_Registro = .RecordCount
-                    Nr_Registro_Atual = 1
+                    ssql_Consulta = String.Empty
+                    If .RecordCount > 0 Then
+                        Nr_Registro = .RecordCount
+                        Nr_Registro_Atual = 1
 
-                    ProgressBar.Visible = True
-                    ProgressBar.Value = 0
-                    ProgressBar.Maximum = .RecordCount
-
-                    System.Windows.Forms.Application.DoEvents()
-                    Dim wsaida As New Mivorio_Tributario
-                    .MoveFirst()
-                    Do While Not .EOF
-                        Me.Text = "Informações de Web Service Mivorio -> " & Format((Nr_Registro_Atual / Nr_Registro) * 100, "#,##0.00") & "%"
-                        If cmb_Agrupar_Saidas_Cupom_Fiscal.SelectedIndex = 0 Then
-                            txt_Processados.Text = "Registro " & Nr_Registro_Atual & " de " & Nr_Registro & " - " & .Fields("CODIGO_LCTO").Value
-                        Else
-                            txt_Processados.Text = "Registro " & Nr_Registro_Atual & " de " & Nr_Registro & " - REDUÇÃO Z - " & .Fields("ORDER_BY").Value
-                        End If
-                        System.Windows.Forms.Application.DoEvents()
-
-                        If cmb_Agrupar_Saidas_Cupom_Fiscal.SelectedIndex = 0 Then
-                            wsaida.LctoFisSai_CupomFiscal(CInt(.Fields("CODIGO_LCTO").Value), False, False, "")
-                        Else
-                            wsaida.LctoFisSai_CupomFiscal(CInt(.Fields("ORDER_BY").Value), False, True, txt_Entidade.Text)
-                        End If
-
-                        ProgressBar.Value = ProgressBar.Value + 1
-
-                        Nr_Registro_Atual += 1
+                        ProgressBar.Visible = True
+                        ProgressBar.Value = 0
+                        ProgressBar.Maximum = .RecordCount
 
                         System.Windows.Forms.Application.DoEvents()
-                        .MoveNext()
-                    Loop
-                    MsgBox("Processamento Concluído", MsgBoxStyle.Information, My.Application.Info.Title)
-                Else
-                    MsgBox("Não há dados a serem processados.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
-                End If
+                        Dim wsaida As New Mivorio_Tributario
+                        .MoveFirst()
+                        Do While Not .EOF
+                            Me.Text = "Informações de Web Service Mivorio -> " & Format((Nr_Registro_Atual / Nr_Registro) * 100, "#,##0.00") & "%"
+                            If cmb_Agrupar_Saidas_Cupom_Fiscal.SelectedIndex = 0 Then
+                                txt_Processados.Text = "Registro " & Nr_Registro_Atual & " de " & Nr_Registro & " - " & .Fields("CODIGO_LCTO").Value
+                            Else
+                                txt_Processados.Text = "Registro " & Nr_Registro_Atual & " de " & Nr_Registro & " - REDUÇÃO Z - " & .Fields("ORDER_BY").Value
+                            End If
+                            System.Windows.Forms.Application.DoEvents()
+
+                            If cmb_Agrupar_Saidas_Cupom_Fiscal.SelectedIndex = 0 Then
+                                wsaida.LctoFisSai_CupomFiscal(CInt(.Fields("CODIGO_LCTO").Value), False, False, "")
+                            Else
+                                wsaida.LctoFisSai_CupomFiscal(CInt(.Fields("ORDER_BY").Value), False, True, txt_Entidade.Text)
+                            End If
+
+                            ProgressBar.Value = ProgressBar.Value + 1
+
+                            Nr_Registro_Atual += 1
+
+                            System.Windows.Forms.Application.DoEvents()
+                            .MoveNext()
+                        Loop
+                        MsgBox("Processamento Concluído", MsgBoxStyle.Information, My.Application.Info.Title)
+                    Else
+                        MsgBox("Não há dados a serem processados.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                    End If
 
                 Finally
                 .Close()
