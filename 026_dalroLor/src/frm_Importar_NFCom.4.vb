@@ -244,11 +244,11 @@ Partial Public Class frm_Importar_NFCom
                         rs = Nothing
 
                     End With
+                Catch
+                    If rs IsNot Nothing AndAlso rs.State = 1 AndAlso Not rs.BOF AndAlso Not rs.EOF Then rs.CancelUpdate()
+                    Throw
                 Finally
-                    If rs IsNot Nothing AndAlso rs.State = 1 Then
-                        rs.CancelUpdate()
-                        rs.Close()
-                    End If
+                    If rs IsNot Nothing AndAlso rs.State = 1 Then rs.Close()
                 End Try
             End If
             codigoFornecedor = If(Integer.TryParse(idFornecedor, codigoFornecedorConvertido), codigoFornecedorConvertido, CType(Nothing, Integer?))

@@ -158,8 +158,11 @@ Partial Public Class frm_Importar_NFe
                             Cod_Veiculo = STR
                         End If
                     End With
+                Catch
+                    If rs.State = ObjectStateEnum.adStateOpen AndAlso Not rs.BOF AndAlso Not rs.EOF Then rs.CancelUpdate()
+                    Throw
                 Finally
-                    Fechar_Recordset(rs)
+                    If rs.State = ObjectStateEnum.adStateOpen Then rs.Close()
                 End Try
             End If
 
@@ -216,8 +219,11 @@ Partial Public Class frm_Importar_NFe
                         ' inserted.
                         Cod_Veiculo = Busca_Identity("TBL_ENTIDADES_VEICULOS")
                     End With
+                Catch
+                    If rs.State = ObjectStateEnum.adStateOpen AndAlso Not rs.BOF AndAlso Not rs.EOF Then rs.CancelUpdate()
+                    Throw
                 Finally
-                    Fechar_Recordset(rs)
+                    If rs.State = ObjectStateEnum.adStateOpen Then rs.Close()
                 End Try
             End If
 
@@ -225,13 +231,6 @@ Partial Public Class frm_Importar_NFe
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
         End Try
     End Function
-
-    Private Sub Fechar_Recordset(ByVal rs As Recordset)
-        If rs.State = ObjectStateEnum.adStateOpen Then
-            If Not rs.BOF AndAlso Not rs.EOF Then rs.CancelUpdate()
-            rs.Close()
-        End If
-    End Sub
 
 #End Region
 
