@@ -55,15 +55,10 @@ Partial Public Class frm_Principal
                     End If
 
                     If X_Proxy.Checked Then
-                        If Trim(txt_Servidor.Text) = "" Or Trim(txt_Porta.Text) = "" Or Not IsNumeric(txt_Porta.Text) Then
-                            MsgBox("Não foram informados parâmetros do Proxy", MsgBoxStyle.Critical, My.Application.Info.Title)
-                            Exit Sub
-                        Else
-                            Dim _Credentials As New NetworkCredential(txt_Usuario.Text, txt_Senha.Text, "")
-                            Dim _Proxy As New System.Net.WebProxy(txt_Servidor.Text, Convert.ToInt32(txt_Porta.Text))
-                            _Proxy.Credentials = _Credentials
-                            downloader.Proxy = _Proxy
-                        End If
+                        Dim _Credentials As New NetworkCredential(txt_Usuario.Text, txt_Senha.Text, "")
+                        Dim _Proxy As New System.Net.WebProxy(txt_Servidor.Text, Convert.ToInt32(txt_Porta.Text))
+                        _Proxy.Credentials = _Credentials
+                        downloader.Proxy = _Proxy
 
                         downloader.DownloadFile(URL & "nMivorioUpgrade.exe", Dir_nMivorio & "nMivorio.exe")
                     Else
@@ -89,15 +84,10 @@ Partial Public Class frm_Principal
                             Dim _Requisicao As WebRequest = WebRequest.Create(URL & "nMivorioUpgrade.exe")
 
                             If X_Proxy.Checked Then
-                                If Trim(txt_Servidor.Text) = "" Or Trim(txt_Porta.Text) = "" Or Not IsNumeric(txt_Porta.Text) Then
-                                    MsgBox("Não foram informados parâmetros do Proxy", MsgBoxStyle.Critical, My.Application.Info.Title)
-                                    Exit Sub
-                                Else
-                                    Dim _Credentials As New NetworkCredential(txt_Usuario.Text, txt_Senha.Text, "")
-                                    Dim _Proxy As New System.Net.WebProxy(txt_Servidor.Text, Convert.ToInt32(txt_Porta.Text))
-                                    _Proxy.Credentials = _Credentials
-                                    _Requisicao.Proxy = _Proxy
-                                End If
+                                Dim _Credentials As New NetworkCredential(txt_Usuario.Text, txt_Senha.Text, "")
+                                Dim _Proxy As New System.Net.WebProxy(txt_Servidor.Text, Convert.ToInt32(txt_Porta.Text))
+                                _Proxy.Credentials = _Credentials
+                                _Requisicao.Proxy = _Proxy
                             End If
 
                             _Resposta = _Requisicao.GetResponse()
