@@ -538,7 +538,11 @@ Partial Public Class frm_Lotes
                 Get_Movimentacao_Lotes = False
             End If
 
+            Tb_Estoque.Close()
+            Tb_Estoque = Nothing
+
         Catch ex As Exception
+            Get_Movimentacao_Lotes = True
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Function
