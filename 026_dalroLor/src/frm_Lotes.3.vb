@@ -250,7 +250,7 @@ Partial Public Class frm_Lotes
         Catch ex As Exception
             ' Discards pending field changes, including a row started by AddNew, so a retry starts
             ' again from the form values.
-            TbLotes.CancelUpdate()
+            If TbLotes.State <> ADODB.ObjectStateEnum.adStateClosed Then TbLotes.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza Do Evento: " & MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 
         End Try
