@@ -108,6 +108,8 @@ Partial Public Class frm_Lotes
 
             frm_Principal.st_Status.Text = "Pronto."
 
+            Loading_Fim(False)
+
         Catch EX As Exception
 
             Call TratarException(EX, System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
@@ -171,6 +173,8 @@ Partial Public Class frm_Lotes
 
     Private Sub Copiar_Registro()
 
+        Dim TbCaracteristicas As New ADODB.Recordset
+
         Try
 
             ' lbl_Cod holds a number only after a lot has been loaded, so a copy needs a loaded
@@ -206,8 +210,6 @@ Partial Public Class frm_Lotes
                 ' This new lot code becomes CD_LOTE on every copied analysis line. Localizar uses
                 ' it at the end to open the copy.
                 Codigo_Pesquisado = Busca_Identity("TBL_LOTES")
-
-                Dim TbCaracteristicas As New ADODB.Recordset
 
                 With TbCaracteristicas
 
@@ -290,6 +292,8 @@ Partial Public Class frm_Lotes
 
         Catch erro As Exception
             Trata_Erros(erro.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            If TbCaracteristicas.State = 1 Then TbCaracteristicas.Close()
         End Try
 
     End Sub
