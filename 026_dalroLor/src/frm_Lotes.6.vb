@@ -24,6 +24,7 @@ Partial Public Class frm_Lotes
     ''' code is flagged and keeps focus in the box.
     ''' </summary>
     Private Sub txt_SubGrupo_Validating(sender As System.Object, e As System.ComponentModel.CancelEventArgs) Handles txt_SubGrupo.Validating
+        Dim Rst As ADODB.Recordset = Nothing
         Try
 
             ' When the text equals txt_DescCampo, no query runs and the error state stays as it
@@ -37,7 +38,7 @@ Partial Public Class frm_Lotes
                 ' Lets the status bar repaint before the query blocks the UI thread.
                 System.Windows.Forms.Application.DoEvents()
 
-                Dim Rst As New ADODB.Recordset
+                Rst = New ADODB.Recordset
                 Dim Sql As String
                 With Rst
                     .ActiveConnection = CnBanco
@@ -71,6 +72,7 @@ Partial Public Class frm_Lotes
         Catch ex As Exception
             ' An error while validating leaves e.Cancel unset, so focus is allowed to leave the
             ' box.
+            If Rst IsNot Nothing AndAlso (Rst.State And ObjectStateEnum.adStateOpen) <> 0 Then Rst.Close()
             Call Trata_Erros(ex.Message & vbNewLine &
                              "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
@@ -313,6 +315,7 @@ Partial Public Class frm_Lotes
     ''' error, so the supplier is optional here.
     ''' </summary>
     Private Sub txt_Fornecedor_Validating(sender As System.Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Fornecedor.Validating
+        Dim Rst As ADODB.Recordset = Nothing
         Try
 
             If txt_Fornecedor.Text = txt_DescCampo Then Exit Sub
@@ -321,7 +324,7 @@ Partial Public Class frm_Lotes
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Fornecedor."
                 System.Windows.Forms.Application.DoEvents()
 
-                Dim Rst As New ADODB.Recordset
+                Rst = New ADODB.Recordset
                 Dim Sql As String
                 With Rst
                     .ActiveConnection = CnBanco
@@ -349,9 +352,11 @@ Partial Public Class frm_Lotes
                 End With
             Else
                 lbl_Fornecedor.Text = ""
+                Call Provider_Erro(frm_Principal.ErrorProvider, txt_Fornecedor, "", ErrorIconAlignment.MiddleLeft)
             End If
 
         Catch ex As Exception
+            If Rst IsNot Nothing AndAlso (Rst.State And ObjectStateEnum.adStateOpen) <> 0 Then Rst.Close()
             Call Trata_Erros(ex.Message & vbNewLine &
                              "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
@@ -404,6 +409,7 @@ Partial Public Class frm_Lotes
     ''' the Get_Filtro_Entidade_Filial filter.
     ''' </summary>
     Private Sub txt_Fabricante_Validating(sender As System.Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Fabricante.Validating
+        Dim Rst As ADODB.Recordset = Nothing
         Try
 
             If txt_Fabricante.Text = txt_DescCampo Then Exit Sub
@@ -413,7 +419,7 @@ Partial Public Class frm_Lotes
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Fabricante."
                 System.Windows.Forms.Application.DoEvents()
 
-                Dim Rst As New ADODB.Recordset
+                Rst = New ADODB.Recordset
                 Dim Sql As String
                 With Rst
                     .ActiveConnection = CnBanco
@@ -441,6 +447,7 @@ Partial Public Class frm_Lotes
             End If
 
         Catch ex As Exception
+            If Rst IsNot Nothing AndAlso (Rst.State And ObjectStateEnum.adStateOpen) <> 0 Then Rst.Close()
             Call Trata_Erros(ex.Message & vbNewLine &
                              "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
@@ -492,6 +499,7 @@ Partial Public Class frm_Lotes
     ''' only an unknown numeric code cancels.
     ''' </summary>
     Private Sub txt_Unidade_Validating(sender As System.Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Unidade.Validating
+        Dim Rst As ADODB.Recordset = Nothing
         Try
 
             If txt_Unidade.Text = txt_DescCampo Then Exit Sub
@@ -500,7 +508,7 @@ Partial Public Class frm_Lotes
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Unidade."
                 System.Windows.Forms.Application.DoEvents()
 
-                Dim Rst As New ADODB.Recordset
+                Rst = New ADODB.Recordset
                 Dim Sql As String
                 With Rst
                     .ActiveConnection = CnBanco
@@ -528,6 +536,7 @@ Partial Public Class frm_Lotes
             End If
 
         Catch ex As Exception
+            If Rst IsNot Nothing AndAlso (Rst.State And ObjectStateEnum.adStateOpen) <> 0 Then Rst.Close()
             Call Trata_Erros(ex.Message & vbNewLine &
                              "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
