@@ -33,7 +33,7 @@ Partial Public Class frm_Lotes
             End If
 
             'Código em Padrão Automático "Lote Anual"
-            txt_Codigo.Text = ""
+            If txt_Codigo.Text.IndexOf("/") < 0 Then txt_Codigo.Text = ""
 
             If Trim(txt_Codigo.Text) = "" Then Get_Lote_Anual()
 
@@ -85,10 +85,11 @@ Partial Public Class frm_Lotes
                     .ActiveConnection = CnBanco
                     .CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
-                    Sql = "SELECT CD_SUBGRUPO, DS_SUBGRUPO, DS_MATERIAL FROM DBO.SEL_MATERIAIS WHERE CD_MATERIAL = " & txt_Produto.Text &
-                          " OR CD_CODBARRA = '" & txt_Produto.Text & "' AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "'" &
+                    Sql = "SELECT CD_SUBGRUPO, DS_SUBGRUPO, DS_MATERIAL FROM DBO.SEL_MATERIAIS WHERE (CD_MATERIAL = " & txt_Produto.Text &
+                          " OR CD_CODBARRA = '" & txt_Produto.Text & "') AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "'" &
                           " OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%' OR CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
 
+                    Try
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rst, Sql)
                     Sql = String.Empty
 
@@ -108,7 +109,9 @@ Partial Public Class frm_Lotes
 
                     End If
 
-                    .Close()
+                    Finally
+                        If (.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then .Close()
+                    End Try
                 End With
 
                 rst = Nothing
