@@ -257,10 +257,6 @@ Public Class frm_Lotes_Impressao_Etiquetas
 
     Private Sub btn_Lote_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Lote.Click
         Try
-            If Not IsNumeric(Me.txt_Lote.Text) Then
-                Exit Sub
-            End If
-
             frm_Nome = Me.Name
 
             Call Centra_Pesquisa_Sem_Maximizar(frm_PesqLotes)
