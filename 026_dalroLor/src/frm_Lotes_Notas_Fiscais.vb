@@ -297,7 +297,7 @@ Public Class frm_Lotes_Notas_Fiscais
             Application.DoEvents()
 
             ' These checks only set error marks. Saving stops below if any mark remains.
-            If CDbl(txt_NrDocumento.Text) <= 0 Then
+            If IsNumeric(txt_NrDocumento.Text) AndAlso CDbl(txt_NrDocumento.Text) <= 0 Then
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_NrDocumento, "O Número do Documento deve ser Maior que Zero.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
             End If
 
@@ -374,7 +374,7 @@ Public Class frm_Lotes_Notas_Fiscais
             st_Status.Text = "Pronto."
         Catch ex As Exception
             ' A failure at any step discards the pending AddNew or field changes on TbLotesNF.
-            TbLotesNF.CancelUpdate()
+            If TbLotesNF.State = ADODB.ObjectStateEnum.adStateOpen Then TbLotesNF.CancelUpdate()
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
     End Sub
@@ -555,8 +555,8 @@ Public Class frm_Lotes_Notas_Fiscais
                         .MoveNext()
                     End While
 
-                    ' Only a positive total is written. When every item is deleted, or all
-                    ' products are zero, NR_QUANTIDADE_PRODUTO keeps its earlier value.
+                    ' Only a positive total is written here. When all products are zero,
+                    ' NR_QUANTIDADE_PRODUTO keeps its earlier value.
                     If CDbl(Total) > 0 Then
                         frm_Principal.st_Status.Text = "Aguarde... Atualizando Quantidades do Lote."
                         Application.DoEvents()
@@ -566,6 +566,8 @@ Public Class frm_Lotes_Notas_Fiscais
                         ' a Double.
                         CnBanco.Execute("UPDATE DBO.TBL_LOTES SET NR_QUANTIDADE_PRODUTO = " & Replace(CStr(CDbl(Total)), ",", ".") & " WHERE CD_LOTE = " & CLng(frm_Lotes.lbl_Cod.Text))
                     End If
+                Else
+                    CnBanco.Execute("UPDATE DBO.TBL_LOTES SET NR_QUANTIDADE_PRODUTO = 0 WHERE CD_LOTE = " & CLng(frm_Lotes.lbl_Cod.Text))
                 End If
 
                 .Close()
@@ -625,7 +627,7 @@ Public Class frm_Lotes_Notas_Fiscais
                 .ActiveConnection = CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
-                sSql = "SELECT * FROM DBO.TBL_LOTES_NOTAS_FISCAIS WHERE (CD_LOTE = " & CLng(ed_Lote.Text) & ")"
+                sSql = "SELECT * FROM DBO.TBL_LOTES_NOTAS_FISCAIS WHERE (CD_LOTE = " & CLng(ed_Lote.Text) & ") ORDER BY CD_ITEM"
                 Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TabelaFechada, sSql)
 
                 sSql = String.Empty
@@ -780,11 +782,12 @@ Public Class frm_Lotes_Notas_Fiscais
 
     Private Sub frm_Lotes_Notas_Fiscais_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         Try
-            ' When called with a code, Localizar fills the header and grid itself, so header
-            ' alignment and maximizing are skipped.
+            ' When called with a code, Localizar fills the header and grid itself, so only the
+            ' column setup runs first and maximizing is skipped.
             Select Case frm_Nome
                 Case "CHAMOU_CADASTRO"
                     If Codigo_Pesquisado > 0 Then
+                        Call Alinha_Header()
                         Localizar()
                         Exit Sub
                     End If
@@ -953,7 +956,7 @@ Public Class frm_Lotes_Notas_Fiscais
             End If
 
             ' An empty message clears the mark, and only a positive number clears it.
-            If CDbl(txt_NrDocumento.Text) > 0 Then
+            If IsNumeric(txt_NrDocumento.Text) AndAlso CDbl(txt_NrDocumento.Text) > 0 Then
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_NrDocumento, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
             End If
 
