@@ -96,6 +96,9 @@ Partial Public Class frm_Materiais
                 Exit Sub
             End If
 
+            Dim codigoMaterialAtual As Long = 0
+            Long.TryParse(Trim(txt_Codigo.Text), codigoMaterialAtual)
+
             ' When barcodes may repeat codes from the identification detail, the barcode is first
             ' checked against that detail table. A numeric result is the code of the product that
             ' already uses it.
@@ -108,7 +111,7 @@ Partial Public Class frm_Materiais
 
                 ' Single quotes are doubled so that a code containing an apostrophe stays inside
                 ' the SQL string literal.
-                Dim _Codigo_Pesquisa As String = Busca_Campo_Tabela(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, "CD_MATERIAL", "TBL_MATERIAIS_CODIGOS_IDENTIFICACAO", "(CD_IDENTIFICACAO = '" & Replace(txt_CodBarras.Text, "'", "''") & "')", "", "")
+                Dim _Codigo_Pesquisa As String = Busca_Campo_Tabela(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, "CD_MATERIAL", "TBL_MATERIAIS_CODIGOS_IDENTIFICACAO", "(CD_IDENTIFICACAO = '" & Replace(txt_CodBarras.Text, "'", "''") & "') AND CD_MATERIAL <> " & codigoMaterialAtual, "", "")
 
                 If IsNumeric(_Codigo_Pesquisa) Then
                     MsgBox("Já Existe Produto com Código de Identificação Igual ao Código de Barras Informado" & vbNewLine & _
@@ -138,7 +141,7 @@ Partial Public Class frm_Materiais
                 ' fire.
                 .CursorLocation = CursorLocationEnum.adUseClient
 
-                sSQL = "SELECT CD_MATERIAL, X_SERVICO FROM DBO.TBL_MATERIAIS WHERE (CD_CODBARRA = '" & Replace(txt_CodBarras.Text, "'", "''") & "')"
+                sSQL = "SELECT CD_MATERIAL, X_SERVICO FROM DBO.TBL_MATERIAIS WHERE (CD_CODBARRA = '" & Replace(txt_CodBarras.Text, "'", "''") & "') AND CD_MATERIAL <> " & codigoMaterialAtual
 
                 Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, rsMateriais, sSQL)
 
@@ -270,9 +273,9 @@ Partial Public Class frm_Materiais
                           "Visualizador Cadastro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.Critical,
                           My.Application.Info.Title) = MsgBoxResult.Yes Then
 
-                    ' Loads the first product that has this code and X_SERVICO = 0.
+                    ' Loads the first other product that has this code and X_SERVICO = 0.
                     Codigo_Pesquisado = CInt(Funcoes.retornarValorConsulta(Of String)(
-                        $"SELECT TOP 1 CD_MATERIAL FROM TBL_MATERIAIS WHERE CD_IDENTIFICACAO = '{Replace(txt_CodIdentificacao.Text, "'", "''")}' AND X_SERVICO = 0", "", False))
+                        $"SELECT TOP 1 CD_MATERIAL FROM TBL_MATERIAIS WHERE CD_IDENTIFICACAO = '{Replace(txt_CodIdentificacao.Text, "'", "''")}' AND X_SERVICO = 0 AND CD_MATERIAL <> {codigoMaterialAtual}", "", False))
 
                     Call Localizar()
                 Else
@@ -339,7 +342,10 @@ Partial Public Class frm_Materiais
 
                 .CursorLocation = CursorLocationEnum.adUseClient
 
-                sSQL = "SELECT CD_MATERIAL, X_SERVICO FROM DBO.TBL_MATERIAIS WHERE (CD_INTELIGENTE = '" & Replace(txt_NrCod_Inteligente.Text, "'", "''") & "')"
+                Dim codigoMaterialAtual As Long = 0
+                Long.TryParse(Trim(txt_Codigo.Text), codigoMaterialAtual)
+
+                sSQL = "SELECT CD_MATERIAL, X_SERVICO FROM DBO.TBL_MATERIAIS WHERE (CD_INTELIGENTE = '" & Replace(txt_NrCod_Inteligente.Text, "'", "''") & "') AND CD_MATERIAL <> " & codigoMaterialAtual
 
                 Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, rsMateriais, sSQL)
 
