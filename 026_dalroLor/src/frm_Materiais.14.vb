@@ -760,6 +760,7 @@ Partial Public Class frm_Materiais
         ' Verifica se os campos foram Preenchidos
         '------------------------------------------------------------------------------------------------------------------------------
         Dim Sql As String = Nothing
+        Dim Rst As Recordset = Nothing
 
         Try
             If Me.txt_Codigo.Text = Variaveis.txt_DescCampo Then Exit Sub
@@ -767,7 +768,7 @@ Partial Public Class frm_Materiais
             ' Non-numeric text skips both the barcode step and the lookup, and goes straight to
             ' the status reset.
             If IsNumeric(txt_Codigo.Text) Then
-                Dim Rst As New Recordset
+                Rst = New Recordset
 
                 With Rst
                     ' The barcode is built before the lookup, from the code as typed. That step
@@ -851,6 +852,8 @@ Partial Public Class frm_Materiais
             frm_Principal.st_Status.Text = "Pronto."
 
         Catch ex As Exception
+            If Rst IsNot Nothing AndAlso Rst.State <> 0 Then Call Rst.Close()
+            Rst = Nothing
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
