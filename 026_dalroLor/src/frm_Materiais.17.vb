@@ -206,11 +206,11 @@ Partial Public Class frm_Materiais
                                 Ds_CodBarra = Nr_Prefixo_Codigo_Barras _
                                             & Format(CDbl(M_Rs.Fields.Item("CD_MATERIAL").Value), "000")
                             Else
-                                ' A prefix of zero falls back to "789", but here the code is the
-                                ' raw CD_MATERIAL and is not passed through
-                                ' ObterTamanhoCorretoCodigo.
+                                ' A prefix of zero falls back to "789", and the code is passed
+                                ' through ObterTamanhoCorretoCodigo as in the branch without a
+                                ' prefix.
                                 Ds_CodBarra = "789" _
-                                            & Format(CDbl(M_Rs.Fields.Item("CD_MATERIAL").Value), "000000000")
+                                            & Format(ObterTamanhoCorretoCodigo(M_Rs.Fields.Item("CD_MATERIAL").Value), "000000000")
                             End If
                         Else
                             ' Without a prefix the code is "789" plus the trimmed code padded to
@@ -272,7 +272,7 @@ Partial Public Class frm_Materiais
                 Do While M_Rs.EOF = False
 
                     ' Rows with a null or empty CD_CODBARRA are left with DS_CODBARRA unchanged.
-                    If String.IsNullOrEmpty(M_Rs.Fields.Item("CD_CODBARRA").Value) = False Then
+                    If IsDBNull(M_Rs.Fields.Item("CD_CODBARRA").Value) = False AndAlso String.IsNullOrEmpty(M_Rs.Fields.Item("CD_CODBARRA").Value) = False Then
                         ' Single quotes in the EAN13 result are doubled so the string literal in
                         ' the UPDATE stays closed.
                         CnBanco.Execute(String.Format("UPDATE DBO.TBL_MATERIAIS SET DS_CODBARRA = '{0}' WHERE CD_MATERIAL = ", EAN13(M_Rs.Fields.Item("CD_CODBARRA").Value).Replace("'", "''")) & M_Rs.Fields.Item("CD_MATERIAL").Value, Options:=-1)
