@@ -107,7 +107,7 @@ Partial Public Class frm_Materiais
         Try
             If Me.txt_Cest.Text = txt_DescCampo Then Exit Sub
 
-            If Not IsNothing(Me.txt_Cest.Text) Then
+            If IsNumeric(Me.txt_Cest.Text) Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando CEST."
                 Application.DoEvents()
 
@@ -130,6 +130,8 @@ Partial Public Class frm_Materiais
                         Me.lbl_Cest.Text = .Fields("DS_NCM").Value
 
                         Call Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Cest, "", ErrorIconAlignment.MiddleLeft)
+                    Else
+                        Call Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Cest, "Nenhum CEST com este Código", ErrorIconAlignment.MiddleLeft)
                     End If
 
                     .Close()
