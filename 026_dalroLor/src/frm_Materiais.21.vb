@@ -220,7 +220,12 @@ Partial Public Class frm_Materiais
                 strSQL = String.Empty
 
                 If CRse_Pesq.RecordCount = 0 Then
-                    Call Provider_Erro(frm_Principal.ErrorProvider, txtSitTributariaCOFINSSaida, "Nenhuma Situação Tributária com este Código.", ErrorIconAlignment.MiddleLeft)
+                    If tipo = 1 Then
+                        lblSitTributariaPISSaida.Text = ""
+                        Call Provider_Erro(frm_Principal.ErrorProvider, txtSitTributariaPISSaida, "Nenhuma Situação Tributária com este Código.", ErrorIconAlignment.MiddleLeft)
+                    Else
+                        Call Provider_Erro(frm_Principal.ErrorProvider, txtSitTributariaCOFINSSaida, "Nenhuma Situação Tributária com este Código.", ErrorIconAlignment.MiddleLeft)
+                    End If
                 Else
                     If tipo = 1 Then
                         lblSitTributariaPISSaida.Text = CRse_Pesq.Fields("DS_SITTRIBUTARIA_PIS_COFINS").Value
@@ -240,8 +245,13 @@ Partial Public Class frm_Materiais
                         lblSitTributariaCOFINSSaida.Text = ""
                     End If
                 Else
-                    lblSitTributariaCOFINSSaida.Text = ""
-                    Call Provider_Erro(frm_Principal.ErrorProvider, txtSitTributariaCOFINSSaida, "", ErrorIconAlignment.MiddleLeft)
+                    If tipo = 1 Then
+                        lblSitTributariaPISSaida.Text = ""
+                        Call Provider_Erro(frm_Principal.ErrorProvider, txtSitTributariaPISSaida, "Nenhuma Situação Tributária com este Código.", ErrorIconAlignment.MiddleLeft)
+                    Else
+                        lblSitTributariaCOFINSSaida.Text = ""
+                        Call Provider_Erro(frm_Principal.ErrorProvider, txtSitTributariaCOFINSSaida, "Nenhuma Situação Tributária com este Código.", ErrorIconAlignment.MiddleLeft)
+                    End If
                 End If
             End If
         Catch ex As Exception
@@ -333,7 +343,7 @@ Partial Public Class frm_Materiais
                 txtCodigoTPN.Text = Codigo_Pesquisado
                 BuscaNomePesquisaSecundaria(Codigo_Pesquisado, "TBL_MATERIAIS_NCM_TPN", lblTNP, txtCodigoTPN, "DS_TPN", "CD_TPN", "", True, False)
             Else
-                Provider_Erro(frm_Principal.ErrorProvider, txt_Material, "Produto não encontrado.", ErrorIconAlignment.MiddleLeft)
+                Provider_Erro(frm_Principal.ErrorProvider, txtCodigoTPN, "Produto não encontrado.", ErrorIconAlignment.MiddleLeft)
             End If
         End If
     End Sub
