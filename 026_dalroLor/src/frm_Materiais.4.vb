@@ -265,11 +265,11 @@ Partial Public Class frm_Materiais
 
         Try
 
-            If Not IsNumeric(txt_Codigo.Text) Then
+            If Not IsNumeric(txt_Codigo.Text) OrElse Vetor_Dados_Anterior.Length <= 1 Then
                 Call Gravar(0)
-                ' A non-numeric code after saving means the save did not complete, so there is no
-                ' record to print.
-                If Not IsNumeric(txt_Codigo.Text) Then
+                ' A non-numeric code or a one-element snapshot after saving means the save did not
+                ' complete, so there is no record to print.
+                If Not IsNumeric(txt_Codigo.Text) OrElse Vetor_Dados_Anterior.Length <= 1 Then
                     Exit Sub
                 End If
             Else
@@ -338,9 +338,9 @@ Partial Public Class frm_Materiais
 
         Try
 
-            ' A numeric code means the record exists, so cancelling reloads it and discards the
-            ' edits; otherwise the blank new-record screen is restored.
-            If IsNumeric(txt_Codigo.Text) Then
+            ' A numeric code with a loaded snapshot means the record exists, so cancelling reloads
+            ' it and discards the edits; otherwise the blank new-record screen is restored.
+            If IsNumeric(txt_Codigo.Text) AndAlso Vetor_Dados_Anterior.Length > 1 Then
                 Codigo_Pesquisado = CLng(txt_Codigo.Text)
                 Call Localizar()
                 Call Formata_Campos()
@@ -375,9 +375,9 @@ Partial Public Class frm_Materiais
             frm_Principal.st_Status.Text = "Aguarde... Excluíndo Dados."
             Application.DoEvents()
 
-            ' A non-numeric code is an unsaved new record, so there is nothing to delete and only
-            ' the entry is dropped.
-            If IsNumeric(txt_Codigo.Text) Then
+            ' A non-numeric code or a one-element snapshot is an unsaved new record, so there is
+            ' nothing to delete and only the entry is dropped.
+            If IsNumeric(txt_Codigo.Text) AndAlso Vetor_Dados_Anterior.Length > 1 Then
 
                 ' No is the default button, so pressing Enter does not delete.
                 If MsgBox("Confirma Exclusão do Material : " & txt_Material.Text & "?", vbQuestion + vbYesNo + vbDefaultButton2, My.Application.Info.Title) = vbNo Then
