@@ -179,6 +179,12 @@ Partial Public Class frm_Materiais
 
          Loading_Inicia(False)
 
+         If cmb_Controlado.SelectedIndex = 1 AndAlso cmb_Selecao_Classificacao.SelectedIndex = 0 Then
+            Loading_Fim(False)
+            Provider_Erro(My.Forms.frm_Principal.ErrorProvider, cmb_Selecao_Classificacao, "Informe a classificação do Produto.", ErrorIconAlignment.MiddleLeft)
+            Exit Sub
+         End If
+
          If TbMateriais.RecordCount > 0 Then
             ' This compare must run before VL_VENDA is overwritten further down, because it reads
             ' the stored price from the open row. A new record has RecordCount 0, so it never gets
@@ -213,11 +219,6 @@ Partial Public Class frm_Materiais
 
 
          If cmb_Controlado.SelectedIndex = 1 Then
-            If cmb_Selecao_Classificacao.SelectedIndex = 0 Then
-               Loading_Fim(False)
-               Provider_Erro(My.Forms.frm_Principal.ErrorProvider, cmb_Selecao_Classificacao, "Informe a classificação do Produto.", ErrorIconAlignment.MiddleLeft)
-               Exit Sub
-            End If
             TbMateriais.Fields("NR_SELECAO_CLASSIFICACAO_SIPROQUIM").Value = cmb_Selecao_Classificacao.SelectedIndex
          End If
          ' Both names are written together, and only when either one differs from the value loaded
@@ -716,8 +717,10 @@ Partial Public Class frm_Materiais
          ' Any exception, including a CDbl, CDec or CInt failure on a badly formatted box,
          ' discards the pending field changes. Steps already completed, such as the price history,
          ' stay in place.
-         TbMateriais.CancelUpdate()
+         If TbMateriais.State = 1 AndAlso Not TbMateriais.BOF AndAlso Not TbMateriais.EOF Then TbMateriais.CancelUpdate()
          Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+      Finally
+         If TbMateriais.State = 1 Then TbMateriais.Close()
       End Try
 
    End Sub
