@@ -371,9 +371,11 @@ Partial Public Class frm_Materiais
 
                     Ds_SQL = String.Empty
 
-                    lbl_Material_Fracionado.Text = .Fields("DS_MATERIAL").Value
-
-                    .Close()
+                    Try
+                        lbl_Material_Fracionado.Text = .Fields("DS_MATERIAL").Value
+                    Finally
+                        .Close()
+                    End Try
 
                     Tb_Fracionado = Nothing
                 End With
@@ -513,6 +515,8 @@ Partial Public Class frm_Materiais
             ' "Pronto." appears only on success. After an exception, the last "Aguarde..." message
             ' stays on the status bar.
             frm_Principal.st_Status.Text = "Pronto."
+
+            Call Loading_Fim(False)
 
         Catch Ex As Exception
             ' Any failure is reported with this method's name. Fields set before the failure keep
