@@ -9,6 +9,7 @@ Partial Public Class frm_Materiais
         Dim sql = New System.Text.StringBuilder()
 
         sql.AppendLine("SELECT TOP 1 NR_DOCUMENTO FROM(")
+        sql.AppendLine("SELECT NR_DOCUMENTO FROM (")
 
         sql.AppendLine($"SELECT TOP 1 NR_DOCUMENTO FROM {If(Not faturamento, "TBL_COMPRAS_NOTAFISCAL_ENTRADA", "TBL_NOTAS_FATURAMENTO")}")
         sql.AppendLine($" INNER JOIN {If(Not faturamento, "TBL_COMPRAS_NOTAFISCAL_ENTRADA_ITENS", "TBL_NOTAS_FATURAMENTO_ITENS")}")
@@ -21,6 +22,7 @@ Partial Public Class frm_Materiais
         sql.AppendLine($" AND {If(Not faturamento, "DT_ENTRADA", "DT_EMISSAO")} = '{Format(data, "yyyyMMdd")}'")
 
         sql.AppendLine($" ORDER BY {If(Not faturamento, "TBL_COMPRAS_NOTAFISCAL_ENTRADA.DT_ENTRADA", "TBL_NOTAS_FATURAMENTO.DT_EMISSAO")} DESC")
+        sql.AppendLine(") AS ULTIMO_LANCAMENTO")
         ' When faturamento is False the subquery is closed here and query is ignored. When True,
         ' query must supply the rest of the statement, ending with ") AS TABELA", as
         ' RetornaNumeroCupomFiscal does.
@@ -40,6 +42,7 @@ Partial Public Class frm_Materiais
         sql.AppendLine("UNION ALL")
         sql.AppendLine("")
 
+        sql.AppendLine("SELECT NR_DOCUMENTO FROM (")
         sql.AppendLine("SELECT TOP 1 TBL_PDV.NR_CUPOM_FISCAL AS NR_DOCUMENTO FROM TBL_PDV")
         sql.AppendLine("INNER JOIN TBL_PDV_ITENS")
         sql.AppendLine("ON TBL_PDV.CD_PDV = TBL_PDV_ITENS.CD_PDV")
@@ -48,6 +51,7 @@ Partial Public Class frm_Materiais
         sql.AppendLine($"AND CD_EMPRESA = {Codigo_Empresa} AND CD_FILIAL = {Codigo_Filial}")
         sql.AppendLine($"AND TBL_PDV.DT_LANCAMENTO = '{Format(data, "yyyyMMdd")}' ")
         sql.AppendLine("ORDER BY TBL_PDV.DT_CUPOM_FISCAL DESC")
+        sql.AppendLine(") AS ULTIMO_CUPOM")
         sql.AppendLine(") AS TABELA")
 
         Return sql.ToString()
