@@ -546,9 +546,10 @@ Public Class frm_Materiais_Agregados
             With TbAux
                 .ActiveConnection = CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
-                ' With no ORDER BY, the new numbers follow the order in which the rows come back.
+                ' Rows are read in item order, so each new number is never above the old one.
                 Sql = "SELECT * FROM DBO.TBL_MATERIAIS_AGREGADOS " &
-                      "WHERE (CD_MATERIAL = " & Val(ed_Material.Text) & ")"
+                      "WHERE (CD_MATERIAL = " & Val(ed_Material.Text) & ") " &
+                      "ORDER BY CD_ITEM"
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, TbAux, Sql)
                 Sql = String.Empty
 
@@ -616,8 +617,8 @@ Public Class frm_Materiais_Agregados
                 .Open(Sql, , CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockPessimistic)
                 Sql = String.Empty
 
-                ' When no reverse row exists, one is inserted whatever X_Excluir holds.
-                If .RecordCount <= 0 Then       ' Não existe ainda Similar Gravado
+                ' When no reverse row exists and the link is not being deleted, one is inserted.
+                If .RecordCount <= 0 AndAlso X_Excluir = False Then       ' Não existe ainda Similar Gravado
                     frm_Principal.st_Status.Text = "Aguarde... Vinculando Similar."
                     Application.DoEvents()
                     .AddNew()
@@ -629,7 +630,7 @@ Public Class frm_Materiais_Agregados
                     .Fields("DS_OBS").Value = DBNull.Value
                     .Fields("DT_ATUALIZACAO").Value = Busca_DataHora_Servidor(4)
                     .Update()
-                ElseIf X_Excluir = True Then    ' Se a Linha foi excluída
+                ElseIf X_Excluir = True AndAlso .RecordCount > 0 Then    ' Se a Linha foi excluída
                     frm_Principal.st_Status.Text = "Aguarde... Vinculando Similar."
                     Application.DoEvents()
                     CnBanco.Execute("DELETE FROM DBO.TBL_MATERIAIS_AGREGADOS " &
