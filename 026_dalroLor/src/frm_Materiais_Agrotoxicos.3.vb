@@ -320,7 +320,7 @@ Partial Public Class frm_Materiais_Agrotoxicos
 
                 Call Loading_Inicia(False)
 
-                Call Deleta_Dados("TBL_MATERIAIS_AGROTOXICOS", "(CD_MATERIAL = " + ed_Produto.Text + ")")
+                Call Deleta_Dados("TBL_MATERIAIS_AGROTOXICOS", "(CD_MATERIAL = " + ed_CodMaterial.Text + ")")
 
             Else
 
