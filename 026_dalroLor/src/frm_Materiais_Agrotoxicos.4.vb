@@ -186,7 +186,10 @@ Partial Public Class frm_Materiais_Agrotoxicos
 
             ' This discards the pending AddNew or field edits, so the recordset is not left
             ' holding a half-filled row after a failure.
-            TbSolicitacaoItens.CancelUpdate()
+            If TbSolicitacaoItens.State <> ADODB.ObjectStateEnum.adStateClosed AndAlso _
+               Not TbSolicitacaoItens.BOF AndAlso Not TbSolicitacaoItens.EOF Then
+                TbSolicitacaoItens.CancelUpdate()
+            End If
             Call Procedures.Trata_Erros(ex.Message & vbCrLf & _
                              "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, _
                              Me.Name, Nothing)
