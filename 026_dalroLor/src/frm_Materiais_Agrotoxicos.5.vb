@@ -118,6 +118,8 @@ Partial Public Class frm_Materiais_Agrotoxicos
 
             Controla_Botoes(4)
 
+            Loading_Fim(False)
+
             My.Forms.frm_Principal.st_Status.Text = "Pronto."
 
         Catch ex As Exception
