@@ -177,7 +177,7 @@ Partial Public Class frm_Materiais_Agrotoxicos
     Private Sub txt_ClasseLivros_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_ClasseLivros.LostFocus
         Call SemFocus(Me, txt_ClasseLivros, 1)
     End Sub
-    Private Sub txt_ClasseLivros_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Carencia.KeyPress
+    Private Sub txt_ClasseLivros_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_ClasseLivros.KeyPress
         e.KeyChar = Letras(e.KeyChar, False)
     End Sub
     Private Sub txt_ClasseToxicologica_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_ClasseToxicologica.GotFocus
@@ -410,7 +410,7 @@ Partial Public Class frm_Materiais_Agrotoxicos
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
     Private Sub OnTxtCodigosGotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCodigoDosagem.GotFocus, txtCodigoCultura.GotFocus, txtCodigoDiagnostico.GotFocus, txtCodigoAreaTratar.GotFocus
-        Call ComFocus(Me, txt_CodCultura, "", 1)
+        Call ComFocus(Me, sender, "", 1)
     End Sub
     Private Sub OnTxtCodigosLostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCodigoDosagem.LostFocus, txtCodigoCultura.LostFocus, txtCodigoDiagnostico.LostFocus, txtCodigoAreaTratar.LostFocus
         ' Leaving a code box resets the box that actually lost focus, taken from sender.
