@@ -335,7 +335,7 @@ Partial Public Class frm_Materiais_Agrotoxicos_Cultura
         Handles txtCodigoCultura.GotFocus, txtCodigoDiagnostico.GotFocus, txtCodigoAreaTratar.GotFocus,
         txtCodigoDosagem.GotFocus
 
-        Call ComFocus(Me, txt_CodCultura)
+        Call ComFocus(Me, sender)
     End Sub
     Private Sub OnTxtCodigosLostFocus(sender As Object, e As EventArgs) _
     Handles txtCodigoCultura.LostFocus, txtCodigoDiagnostico.LostFocus, txtCodigoAreaTratar.LostFocus,
