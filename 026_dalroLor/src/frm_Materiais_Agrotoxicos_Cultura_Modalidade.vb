@@ -301,13 +301,13 @@ Partial Public Class frm_Materiais_Agrotoxicos_Cultura
                 .ActiveConnection = CnBanco
                 .CursorLocation = CursorLocationEnum.adUseServer
 
-                strSQL = "SELECT * FROM DBO.TBL_MATERIAIS_AGROTOXICOS_CULTURAS WHERE (CD_MATERIAL = " & CLng(ed_Material.Text) & ")"
+                strSQL = "SELECT * FROM DBO.TBL_MATERIAIS_AGROTOXICOS_CULTURAS WHERE (CD_MATERIAL = " & CLng(ed_Material.Text) & ") ORDER BY CD_ITEM"
                 Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rTemp, strSQL)
 
                 strSQL = String.Empty
 
-                ' This renumbers items 1, 2, 3... in the order the rows come back; the SELECT has
-                ' no ORDER BY. Stored items 2, 5 and 9 become 1, 2 and 3.
+                ' This renumbers items 1, 2, 3... in ascending item order, as the SELECT sorts by
+                ' CD_ITEM. Stored items 2, 5 and 9 become 1, 2 and 3.
                 If .RecordCount > 0 Then
 
                     Dim i As Integer = 1
