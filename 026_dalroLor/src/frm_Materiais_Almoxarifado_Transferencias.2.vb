@@ -307,6 +307,8 @@ Partial Public Class frm_Materiais_Almoxarifado_Transferencias
 
                     If cmd__Tabela.Fields.Item("X_CONTROLE_ESTOQUE_LOTE").Value Or retornarValorConsulta(Of Boolean)($"SELECT X_USA_CONTROLE_LOTES FROM TBL_EMPRESAS WHERE CD_EMPRESA = {Codigo_Empresa}") Then
                         utilizaControleLote = True
+                    Else
+                        utilizaControleLote = False
                     End If
 
                     txt_Lote.Text = String.Empty
