@@ -10,6 +10,7 @@ Partial Public Class frm_Materiais_Atualiza_Estoque_Minimo_Filial
     ''' is committed on its own, so a failure partway through keeps the rows already written.
     ''' </summary>
     Private Sub Gerar_Estoque_Minimo()
+        Dim Rst_Materiais_Estoque_Minimo_Filial As New ADODB.Recordset
         Try
 
             If dgv_Detalhamento.RowCount <= 0 Then
@@ -42,7 +43,6 @@ Partial Public Class frm_Materiais_Atualiza_Estoque_Minimo_Filial
 
             Procedures.Loading_Inicia(False)
 
-            Dim Rst_Materiais_Estoque_Minimo_Filial As New ADODB.Recordset
             Dim SQL As String = ""
             Dim blnException As Boolean = False
 
@@ -141,6 +141,8 @@ Partial Public Class frm_Materiais_Atualiza_Estoque_Minimo_Filial
 
             End With
 
+            If Rst_Materiais_Estoque_Minimo_Filial.State = 1 Then Rst_Materiais_Estoque_Minimo_Filial.Close()
+
             Procedures.Loading_Fim(False)
 
             If blnException = True Then
@@ -152,6 +154,10 @@ Partial Public Class frm_Materiais_Atualiza_Estoque_Minimo_Filial
             frm_Principal.st_Status.Text = "Gravação Concluída com Sucesso."
 
         Catch ex As Exception
+            If Rst_Materiais_Estoque_Minimo_Filial.State = 1 Then
+                If Not Rst_Materiais_Estoque_Minimo_Filial.BOF AndAlso Not Rst_Materiais_Estoque_Minimo_Filial.EOF Then Rst_Materiais_Estoque_Minimo_Filial.CancelUpdate()
+                Rst_Materiais_Estoque_Minimo_Filial.Close()
+            End If
             Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
