@@ -32,7 +32,7 @@ Partial Public Class frm_Materiais_Atualiza_Estoque_Minimo_Filial
                                      "CD_CARTEIRA, CD_FORMA_PAGAMENTO, DS_CARTEIRA, DS_FORMA_PAGAMENTO, CD_OPERACAO, X_CONTRA_NOTA_PRODUTOR, " & _
                                      "X_CUPOM_REFERENCIADO, X_NOTA_EXPORTACAO, X_NOTA_IMPORTACAO, X_ESTOQUE_FUTURO, X_CREDITO_IPI, X_VALOR_UNITARIO_RATEIO " & _
                                      "FROM DBO.SEL_TIPO_DOCUMENTOS " & _
-                                     "WHERE CD_TIPODOCUMENTO = " & txt_TipoDoc.Text & " AND CD_EMPRESA = " & Codigo_Empresa & " AND X_ATIVO = 1"
+                                     "WHERE CD_TIPODOCUMENTO = " & CDec(txt_TipoDoc.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & " AND CD_EMPRESA = " & Codigo_Empresa & " AND X_ATIVO = 1"
                     Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, Rst_TipoDoc, Comando)
                     Comando = String.Empty
 
