@@ -406,7 +406,7 @@ Public Class frm_Materiais_CME_Empresa
             st_Status.Text = "Pronto."
 
         Catch Ex As Exception
-            frm_Materiais_CME_Empresa_Itens.CancelUpdate()
+            If frm_Materiais_CME_Empresa_Itens.State = ADODB.ObjectStateEnum.adStateOpen AndAlso Not frm_Materiais_CME_Empresa_Itens.BOF AndAlso Not frm_Materiais_CME_Empresa_Itens.EOF Then frm_Materiais_CME_Empresa_Itens.CancelUpdate()
             Call Trata_Erros(Ex.Message + vbNewLine + "Natureza do Evento: " + System.Reflection.MethodInfo.GetCurrentMethod.Name, Name, Nothing)
 
         Finally
@@ -450,6 +450,10 @@ Public Class frm_Materiais_CME_Empresa
 
                 If IsNumeric(.Fields("CD_ITEM").Value) Then
                     ed_Item.Text = .Fields("CD_ITEM").Value
+                End If
+
+                If IsNumeric(.Fields("CD_MATERIAL").Value) Then
+                    ed_Material.Text = .Fields("CD_MATERIAL").Value
                 End If
 
                 If IsNumeric(.Fields("CD_EMPRESA").Value) Then
@@ -534,7 +538,10 @@ Public Class frm_Materiais_CME_Empresa
                 If btn_Novo.Enabled = False Then Exit Sub
                 If btn_Editar.Enabled = False Then
                     If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) _
-                    = MsgBoxResult.Yes Then Call Gravar(0)
+                    = MsgBoxResult.Yes Then
+                        Call Gravar(0)
+                        If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) = True Then Exit Sub
+                    End If
                 End If
             End If
 
@@ -651,7 +658,7 @@ Public Class frm_Materiais_CME_Empresa
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
                 'Busca os Itens do Material para Renumeração
-                Comando = "SELECT * FROM DBO.TBL_MATERIAIS_CME_EMPRESA WHERE (CD_MATERIAL = " & Val(ed_Material.Text) & ")"
+                Comando = "SELECT * FROM DBO.TBL_MATERIAIS_CME_EMPRESA WHERE (CD_MATERIAL = " & Val(ed_Material.Text) & ") ORDER BY CD_ITEM"
                 Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name,
                                      Name,
                                      0,
@@ -816,6 +823,7 @@ Public Class frm_Materiais_CME_Empresa
                 '*************************************************************************************************
                 'Se veio da Pesquisa(Através do Menu Suspenso ou no Item) já traz o Registro Carregado na Tela
                 '*************************************************************************************************
+                Call Alinha_Header()
                 Call Localizar()
                 Exit Sub
             End If
@@ -1493,6 +1501,8 @@ Public Class frm_Materiais_CME_Empresa
         Try
             'Inalterado.
             If txt_Filial.Text = txt_DescCampo Then Exit Sub
+
+            lbl_Filial.Text = ""
 
             If IsNumeric(txt_Filial.Text) = True Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Filial."
