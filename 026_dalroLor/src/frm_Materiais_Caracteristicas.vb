@@ -390,7 +390,7 @@ Public Class frm_Materiais_Caracteristicas
         Catch ex As Exception
             ' This drops the pending AddNew or edit, so the next save does not start from a
             ' half-filled row.
-            TbLaudoItens.CancelUpdate()
+            If TbLaudoItens.State = ADODB.ObjectStateEnum.adStateOpen AndAlso Not TbLaudoItens.BOF AndAlso Not TbLaudoItens.EOF Then TbLaudoItens.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
 
@@ -519,6 +519,7 @@ Public Class frm_Materiais_Caracteristicas
                 If btn_Editar.Enabled = False Then
                     If MsgBox("Salvar Registro?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, My.Application.Info.Title) = MsgBoxResult.Yes Then
                         Call Gravar(0)
+                        If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) = True Then Exit Sub
                     End If
                 End If
             End If
@@ -620,7 +621,7 @@ Public Class frm_Materiais_Caracteristicas
             With rs
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
-                sql = "SELECT * FROM DBO.SEL_MATERIAIS_CARACTERISTICAS WHERE (CD_MATERIAL = " & Val(ed_Lote.Text) & ")"
+                sql = "SELECT * FROM DBO.SEL_MATERIAIS_CARACTERISTICAS WHERE (CD_MATERIAL = " & Val(ed_Lote.Text) & ") ORDER BY CD_ITEM"
                 Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, rs, sql)
                 sql = String.Empty
 
@@ -742,9 +743,10 @@ Public Class frm_Materiais_Caracteristicas
     Private Sub frm_Materiais_Caracteristicas_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Shown
 
         Try 
-            ' When opened from another screen with an item number, that item is loaded directly
-            ' and the rest of the setup is skipped.
+            ' When opened from another screen with an item number, the grid columns are set up,
+            ' that item is loaded directly and the rest of the setup is skipped.
             If frm_Nome = "CHAMOU_CADASTRO" AndAlso Codigo_Pesquisado > 0 Then
+                Call Alinha_Header()
                 Call Localizar()
                 Exit Sub
             End If
