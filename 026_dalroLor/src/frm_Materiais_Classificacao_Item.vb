@@ -358,7 +358,7 @@ Public Class frm_Materiais_Classificacao_Item
         Catch Ex As Exception
             ' CancelUpdate drops pending field values so TbModelo is not left in the middle of an
             ' edit.
-            TbModelo.CancelUpdate()
+            If TbModelo.State = 1 Then TbModelo.CancelUpdate()
             Trata_Erros(Ex.Message + vbNewLine + "Natureza do Evento: " + System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -419,6 +419,7 @@ Public Class frm_Materiais_Classificacao_Item
                 If (Me.ActiveControl Is Nothing = False) Then txt_DescCampo = Me.ActiveControl.Text
             End If
             Call Controla_Botoes(4)
+            Call Loading_Fim(False)
             frm_Principal.st_Status.Text = "Pronto."
 
         Catch Ex As Exception
@@ -438,7 +439,10 @@ Public Class frm_Materiais_Classificacao_Item
                     Exit Sub
                 Else
                     If (btn_Editar.Enabled = False) Then
-                        If (MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = vbYes) Then Call Gravar(0)
+                        If (MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = vbYes) Then
+                            Call Gravar(0)
+                            If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) = True Then Exit Sub
+                        End If
                     End If
                 End If
             End If
