@@ -413,7 +413,7 @@ Public Class frm_Materiais_Codigos_Identificacao
         Catch Ex As Exception
             ' Drops a pending AddNew or edit so the shared recordset isn't left in edit mode for
             ' the next save.
-            frm_Materiais_Codigos_Identificacao_Itens.CancelUpdate()
+            If frm_Materiais_Codigos_Identificacao_Itens.State = ADODB.ObjectStateEnum.adStateOpen Then frm_Materiais_Codigos_Identificacao_Itens.CancelUpdate()
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -603,7 +603,7 @@ Public Class frm_Materiais_Codigos_Identificacao
 
                 Dim Cd_Material As String = CLng(ed_Material.Text).ToString()
 
-                SQL = "SELECT * FROM DBO.TBL_MATERIAIS_CODIGOS_IDENTIFICACAO WHERE (CD_MATERIAL = " & Cd_Material & ")"
+                SQL = "SELECT * FROM DBO.TBL_MATERIAIS_CODIGOS_IDENTIFICACAO WHERE (CD_MATERIAL = " & Cd_Material & ") ORDER BY CD_ITEM"
 
                 'Abre o Recordset para Verificação
                 Abrir_RecordSet("Atualiza_Item", Me.Name, 0, Rst, SQL)
