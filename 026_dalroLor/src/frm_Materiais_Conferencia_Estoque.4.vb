@@ -127,6 +127,7 @@ Partial Public Class frm_Materiais_Conferencia_Estoque
             Dim Ds_Linha As String = ""
 
             Sr_Arquivo = IO.File.OpenText(Ds_Arquivo)
+            Try
 
             Ds_Linha = Sr_Arquivo.ReadLine()
             While Ds_Linha IsNot Nothing
@@ -148,7 +149,9 @@ Partial Public Class frm_Materiais_Conferencia_Estoque
                 Ds_Linha = Sr_Arquivo.ReadLine()
             End While
 
-            Sr_Arquivo.Close()
+            Finally
+                Sr_Arquivo.Close()
+            End Try
 
             If tv_Inconsistencias.Nodes.Count <= 0 Then
                 pnl_Inconsistencias.Visible = False
