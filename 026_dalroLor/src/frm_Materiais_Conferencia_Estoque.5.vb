@@ -293,10 +293,10 @@ Partial Public Class frm_Materiais_Conferencia_Estoque
                     .CursorLocation = ADODB.CursorLocationEnum.adUseClient
                 End With
 
-                ' The branch is looked up under Codigo_Empresa, not the code typed in ed_Empresa.
+                ' The branch is looked up under the code typed in ed_Empresa, or under Codigo_Empresa when that field holds no number.
                 Sql_Pesquisa = "SELECT DS_FILIAL FROM DBO.TBL_EMPRESAS_FILIAIS " & _
                                "WHERE CD_FILIAL = " & ed_Filial.Text & " AND " & _
-                                     "CD_EMPRESA = " & Codigo_Empresa
+                                     "CD_EMPRESA = " & IIf(IsNumeric(ed_Empresa.Text), ed_Empresa.Text, Codigo_Empresa)
 
                 Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst_Pesquisa, Sql_Pesquisa)
                 Sql_Pesquisa = String.Empty
