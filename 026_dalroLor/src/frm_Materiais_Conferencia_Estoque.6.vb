@@ -149,6 +149,7 @@ Partial Public Class frm_Materiais_Conferencia_Estoque
         QtAjustada = String.Empty
     End Sub
     Private Sub dgv_Pesquisa_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgv_Pesquisa.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros_Decimal
         If DirectCast(sender, DataGridView).CurrentCell.ColumnIndex = 5 Then
             AddHandler e.Control.KeyPress, AddressOf Grid_Numeros_Decimal
         End If
@@ -167,9 +168,10 @@ Partial Public Class frm_Materiais_Conferencia_Estoque
     End Sub
     Private Sub btn_Salvar_Inconsistencias_Click(sender As System.Object, _
                                                  e As System.EventArgs) Handles btn_Salvar_Inconsistencias.Click
-        Dim Arquivo As StreamWriter = New StreamWriter("C:\Exp\Inconsistencias_Conferencia_Inventario_" & Codigo_Usuario & ".txt")
+        Dim Arquivo As StreamWriter = Nothing
         Try
             Loading_Inicia(False)
+            Arquivo = New StreamWriter("C:\Exp\Inconsistencias_Conferencia_Inventario_" & Codigo_Usuario & ".txt")
             Dim ItemTreeNode As New TreeNode
             For Each ItemTreeNode In tv_Inconsistencias.Nodes
                 Arquivo.WriteLine(Replace(ItemTreeNode.Text, "TreeNode: ", "") & vbNewLine)
@@ -178,7 +180,7 @@ Partial Public Class frm_Materiais_Conferencia_Estoque
             Loading_Fim(False)
             Process.Start("C:\Exp\Inconsistencias_Conferencia_Inventario_" & Codigo_Usuario & ".txt")
         Catch Ex As Exception
-            Arquivo.Close()
+            If Arquivo IsNot Nothing Then Arquivo.Close()
             Loading_Fim(False)
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
