@@ -240,9 +240,8 @@ Public Class frm_Materiais_Contagem_Estoque
             If ds.Tables.Count > 0 Then
                 If ds.Tables(0).Rows.Count > 0 Then
 
-                    ' A DBNull value becomes "" through ToString. CBool("") then throws, and the
-                    ' handler skips the rest of Load, including Novo(0).
-                    X_Conferencia_Produto = CBool(ds.Tables(0).Rows(0)("X_CONFERENCIA_PRODUTOS_CONTAGEM").ToString)
+                    ' A DBNull value leaves the default False.
+                    If Not IsDBNull(ds.Tables(0).Rows(0)("X_CONFERENCIA_PRODUTOS_CONTAGEM")) Then X_Conferencia_Produto = CBool(ds.Tables(0).Rows(0)("X_CONFERENCIA_PRODUTOS_CONTAGEM").ToString)
 
                 End If
             End If
@@ -373,8 +372,12 @@ Public Class frm_Materiais_Contagem_Estoque
                             Exit Try
                         Case MsgBoxResult.Yes
                             Gravar(0)
-                            ' After Yes, the error check at 011 still runs. If Gravar stopped on a
-                            ' validation error, the form stays open.
+                            ' After Yes, the form stays open if the save did not complete, and the
+                            ' error check at 011 still runs.
+                            If btn_Salvar.Enabled = True Then
+                                e.Cancel = True
+                                Exit Try
+                            End If
                             GoTo 011
                         Case MsgBoxResult.No
                             GoTo 010
@@ -983,7 +986,7 @@ Public Class frm_Materiais_Contagem_Estoque
         Catch ex As System.Exception
             ' Discards a pending AddNew or field edits, so the recordset does not keep
             ' half-written values.
-            TbContagem_Estoque.CancelUpdate()
+            If TbContagem_Estoque.State = 1 AndAlso Not TbContagem_Estoque.BOF AndAlso Not TbContagem_Estoque.EOF Then TbContagem_Estoque.CancelUpdate()
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
