@@ -502,7 +502,7 @@ Partial Public Class frm_Materiais_Contagem_Estoque_Itens
         Catch ex As Exception
             ' Discards pending AddNew or field edits so the shared recordset is not left mid-edit
             ' for the next save.
-            TbRequisicaoItens.CancelUpdate()
+            If TbRequisicaoItens.State <> 0 AndAlso Not TbRequisicaoItens.BOF AndAlso Not TbRequisicaoItens.EOF Then TbRequisicaoItens.CancelUpdate()
 
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
 
