@@ -71,7 +71,10 @@ Partial Public Class frm_Materiais_Contagem_Estoque_Itens
                 ' the zero check instead of reloading the same item.
                 Variaveis.Codigo_Pesquisado = 0
                 SQL = String.Empty
-                If .RecordCount <= 0 Then Call Procedures.Loading_Fim(False)
+                If .RecordCount <= 0 Then
+                    Call Procedures.Loading_Fim(False)
+                    Exit Sub
+                End If
                 If IsNumeric(.Fields("CD_ID").Value) Then lbl_ID.Text = .Fields("CD_ID").Value
                 If IsNumeric(.Fields("CD_ITEM").Value) Then ed_Item.Text = .Fields("CD_ITEM").Value
                 If IsNumeric(.Fields("CD_MATERIAL").Value) Then txt_Produto.Text = .Fields("CD_MATERIAL").Value
@@ -245,7 +248,7 @@ Partial Public Class frm_Materiais_Contagem_Estoque_Itens
                     dgv_Detalhamento.Columns("NR_QUANTIDADE_ESTOQUE").DefaultCellStyle.Format = "n" & Numero_Casas_Decimais_Quantidade
                     dgv_Detalhamento.Columns("NR_ESTOQUE_ATUAL").DefaultCellStyle.Format = "n" & Numero_Casas_Decimais_Quantidade
                 End If
-                If IsNumeric(.Fields("CD_ALMOXARIFADO_PADRAO").Value) Then
+                If .RecordCount > 0 AndAlso IsNumeric(.Fields("CD_ALMOXARIFADO_PADRAO").Value) Then
                     Cod_Almoxarifado_Padrao = .Fields("CD_ALMOXARIFADO_PADRAO").Value
                     Ds_Almoxarifado_Padrao = .Fields("DS_ALMOXARIFADO_PADRAO").Value
                 End If
