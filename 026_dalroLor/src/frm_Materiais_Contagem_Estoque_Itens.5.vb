@@ -193,7 +193,7 @@ Partial Public Class frm_Materiais_Contagem_Estoque_Itens
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
             End With
 
-            SQL = "SELECT * FROM DBO.TBL_MATERIAIS_CONTAGEM_ESTOQUE_ITENS WHERE (CD_LANCAMENTO = " & Val(ed_Lancamento.Text) & ")"
+            SQL = "SELECT * FROM DBO.TBL_MATERIAIS_CONTAGEM_ESTOQUE_ITENS WHERE (CD_LANCAMENTO = " & Val(ed_Lancamento.Text) & ") ORDER BY CD_ITEM"
 
             Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, Tabela, SQL)
             SQL = String.Empty
@@ -422,6 +422,10 @@ Partial Public Class frm_Materiais_Contagem_Estoque_Itens
                             Exit Sub
                         Case vbYes
                             Call Gravar(0)
+                            If btn_Salvar.Enabled = True Then
+                                e.Cancel = True
+                                Exit Sub
+                            End If
                         Case vbNo
                             frm_Principal.ErrorProvider.Clear()
                             ' When the MDI parent is closing, the form is disposed here after
