@@ -5,7 +5,7 @@ Partial Public Class frm_Materiais_Contagem_Estoque_Itens
     Inherits Form
 
     Private Sub txt_Produto_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Produto.Validating
-        Dim tabela As Recordset
+        Dim tabela As Recordset = Nothing
         Dim Comando As String
 
         Try
@@ -74,19 +74,6 @@ Partial Public Class frm_Materiais_Contagem_Estoque_Itens
 
                     txt_VlCusto.Text = Busca_CustoMedio(txt_Produto.Text, frm_Materiais_Contagem_Estoque.ed_Filial.Text)
 
-                    'mostra o nr de estoque
-                    Dim dsEstoque As DataSet = New DataSet
-                    If IsNumeric(txt_Lote.Text) Then
-                        'busca o nr de estoque do lote
-                        dsEstoque = Get_Estoque_Produto_Lotes_Contagem(txt_Produto.Text, txt_Lote.Text, frm_Materiais_Contagem_Estoque.ed_Filial.Text, "")
-                    Else
-                        'busca o nr de estoque do produto
-                        dsEstoque = Get_Estoque_Produto(txt_Produto.Text, Codigo_Filial, txt_Almoxarifado.Text)
-                    End If
-                    If dsEstoque.Tables.Count > 0 AndAlso dsEstoque.Tables(0).Rows.Count > 0 Then
-                        ed_NrEstoque_Atual.Text = dsEstoque.Tables(0).Rows(0).Item("NR_ESTOQUE").ToString
-                    End If
-
                 End If
 
                 'seleciona o lote padrão do produto
@@ -107,6 +94,23 @@ Partial Public Class frm_Materiais_Contagem_Estoque_Itens
                     lbl_Almoxarifado.Text = ""
                 End If
                 _loteServico.ValidarHabilitacaoLoteMaterial(txt_Produto.Text, label_Lote, txt_Lote, lbl_Lote, btn_Lote, False)
+
+                If tabela.RecordCount > 0 Then
+                    'mostra o nr de estoque
+                    Dim dsEstoque As DataSet = New DataSet
+                    If IsNumeric(txt_Lote.Text) Then
+                        'busca o nr de estoque do lote
+                        dsEstoque = Get_Estoque_Produto_Lotes_Contagem(txt_Produto.Text, txt_Lote.Text, frm_Materiais_Contagem_Estoque.ed_Filial.Text, "")
+                    Else
+                        'busca o nr de estoque do produto
+                        dsEstoque = Get_Estoque_Produto(txt_Produto.Text, Codigo_Filial, txt_Almoxarifado.Text)
+                    End If
+                    If dsEstoque.Tables.Count > 0 AndAlso dsEstoque.Tables(0).Rows.Count > 0 Then
+                        ed_NrEstoque_Atual.Text = dsEstoque.Tables(0).Rows(0).Item("NR_ESTOQUE").ToString
+                    Else
+                        ed_NrEstoque_Atual.Text = ""
+                    End If
+                End If
 
                 tabela.Close()
                 tabela = Nothing
@@ -135,6 +139,8 @@ Partial Public Class frm_Materiais_Contagem_Estoque_Itens
                         End If
                         If dsEstoque.Tables.Count > 0 AndAlso dsEstoque.Tables(0).Rows.Count > 0 Then
                             ed_NrEstoque_Atual.Text = dsEstoque.Tables(0).Rows(0).Item("NR_ESTOQUE").ToString
+                        Else
+                            ed_NrEstoque_Atual.Text = ""
                         End If
 
                     End If
@@ -148,6 +154,10 @@ Partial Public Class frm_Materiais_Contagem_Estoque_Itens
 
         Catch Excep As Exception
             Trata_Erros(Excep.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
+        Finally
+            If tabela IsNot Nothing AndAlso tabela.State = 1 Then
+                tabela.Close()
+            End If
         End Try
 
     End Sub
@@ -171,6 +181,8 @@ Partial Public Class frm_Materiais_Contagem_Estoque_Itens
             End If
             If dsEstoque.Tables.Count > 0 AndAlso dsEstoque.Tables(0).Rows.Count > 0 Then
                 ed_NrEstoque_Atual.Text = dsEstoque.Tables(0).Rows(0).Item("NR_ESTOQUE").ToString
+            Else
+                ed_NrEstoque_Atual.Text = ""
             End If
 
             Formata_Campos()
