@@ -42,6 +42,7 @@ Partial Public Class frm_Materiais_Contagem_Estoque_Itens
     End Sub
 
     Private Sub Importar_Produtos(Ds_Arquivo As String)
+        Dim NrItem_Inicial As String = ""
         Try
 
             If Not System.IO.File.Exists(Ds_Arquivo) Then
@@ -100,6 +101,7 @@ Partial Public Class frm_Materiais_Contagem_Estoque_Itens
 
             End If
 
+            NrItem_Inicial = NrItem
             Dim Codigo_Almoxarifado As Boolean = False
 
             If Ds_Dados.Tables(0).Rows.Count > 0 Then
@@ -199,7 +201,9 @@ Partial Public Class frm_Materiais_Contagem_Estoque_Itens
 
         Catch ex As Exception
             Try
-                CnBanco.Execute("DELETE FROM DBO.TBL_MATERIAIS_CONTAGEM_ESTOQUE_ITENS WHERE CD_LANCAMENTO = " & ed_Lancamento.Text)
+                If IsNumeric(NrItem_Inicial) Then
+                    Executar_Consulta("DELETE FROM DBO.TBL_MATERIAIS_CONTAGEM_ESTOQUE_ITENS WHERE CD_LANCAMENTO = ? AND CD_ITEM >= ?", CLng(ed_Lancamento.Text), CLng(NrItem_Inicial))
+                End If
             Catch Exe As Exception
 
             End Try
@@ -208,6 +212,8 @@ Partial Public Class frm_Materiais_Contagem_Estoque_Itens
     End Sub
 
     Private Sub Importar_Produtos_Coletor(Ds_Arquivo As String)
+        Dim NrItem_Inicial As String = ""
+        Dim objReader As StreamReader = Nothing
         Try
 
             If Not System.IO.File.Exists(Ds_Arquivo) Then
@@ -240,7 +246,8 @@ Partial Public Class frm_Materiais_Contagem_Estoque_Itens
             fs.ActiveConnection = CnBanco
             fs.CursorLocation = 3
 
-            Dim objReader As StreamReader = File.OpenText(Ds_Arquivo)
+            NrItem_Inicial = NrItem
+            objReader = File.OpenText(Ds_Arquivo)
             Dim Arquivo_Texto As String
             Arquivo_Texto = objReader.ReadLine()
 
@@ -283,6 +290,8 @@ Partial Public Class frm_Materiais_Contagem_Estoque_Itens
                     Dim Ds_Dados_Lote As New DataSet
 
                     Ds_Dados_Lote = Get_Estoque_Produto(strNome1, Codigo_Filial, txt_Almoxarifado.Text)
+
+                    NR_ESTOQUE = ""
 
                     If Ds_Dados_Lote.Tables.Count > 0 Then
                         If Ds_Dados_Lote.Tables(0).Rows.Count > 0 Then
@@ -367,11 +376,15 @@ Partial Public Class frm_Materiais_Contagem_Estoque_Itens
 
         Catch ex As Exception
             Try
-                CnBanco.Execute("DELETE FROM DBO.TBL_MATERIAIS_CONTAGEM_ESTOQUE_ITENS WHERE CD_LANCAMENTO = " & ed_Lancamento.Text)
+                If IsNumeric(NrItem_Inicial) Then
+                    Executar_Consulta("DELETE FROM DBO.TBL_MATERIAIS_CONTAGEM_ESTOQUE_ITENS WHERE CD_LANCAMENTO = ? AND CD_ITEM >= ?", CLng(ed_Lancamento.Text), CLng(NrItem_Inicial))
+                End If
             Catch Exe As Exception
 
             End Try
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
+        Finally
+            If objReader IsNot Nothing Then objReader.Close()
         End Try
     End Sub
 
