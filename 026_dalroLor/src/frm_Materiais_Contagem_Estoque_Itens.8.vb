@@ -102,6 +102,8 @@ Partial Public Class frm_Materiais_Contagem_Estoque_Itens
             lbl_NrQuantidade_Convertida.Text = 0
             lbl_NrQuantidade_Convertida.Visible = False
             Nr_Fator_Conversao = 0
+            Rst_Pesquisa.Close()
+            Rst_Pesquisa = Nothing
             Exit Sub
          End If
          Rst_Pesquisa.Close()
