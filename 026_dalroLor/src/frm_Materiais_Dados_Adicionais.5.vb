@@ -688,7 +688,9 @@ Partial Public Class frm_Materiais_Dados_Adicionais
         Catch ex As Exception
             ' Drops the pending AddNew or field edits so the recordset is not left mid-edit for
             ' the next save.
-            Tb_DadosAdicionais.CancelUpdate()
+            If Tb_DadosAdicionais.State = 1 Then
+                Tb_DadosAdicionais.CancelUpdate()
+            End If
             Call Trata_Erros(ex.Message & vbCrLf &
                              "Natureza do Evento: " & Reflection.MethodInfo.GetCurrentMethod.Name, Name, Nothing)
         End Try
