@@ -220,7 +220,7 @@ Partial Public Class frm_Materiais_Dados_Veiculos_Novos
         Catch ex As Exception
             ' Discards the pending AddNew or edits, so the still-open recordset does not carry
             ' them into the next save.
-            Tb_DadosAdicionais.CancelUpdate()
+            If Tb_DadosAdicionais.State <> ADODB.ObjectStateEnum.adStateClosed AndAlso Not Tb_DadosAdicionais.BOF AndAlso Not Tb_DadosAdicionais.EOF Then Tb_DadosAdicionais.CancelUpdate()
             Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name)
         End Try
     End Sub
