@@ -94,6 +94,8 @@ Partial Public Class frm_Materiais_Dados_Veiculos_Novos
 
             End With
 
+            Loading_Fim(False)
+
             Controla_Botoes(4)
 
             frm_Principal.st_Status.Text = "Pronto."
