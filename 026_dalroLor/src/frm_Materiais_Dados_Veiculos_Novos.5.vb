@@ -26,10 +26,10 @@ Partial Public Class frm_Materiais_Dados_Veiculos_Novos
         Dim lista As New BindingList(Of MaterialVeiculosNovosVeiculo)(resultado.ToList)
 
         ' In Windows Forms, assigning DataSource raises SelectedIndexChanged, so the species list
-        ' is rebuilt here, before the display and value members are set.
-        cmb_Tipo_Veiculo.DataSource = lista
+        ' is rebuilt here, after the display and value members are set.
         cmb_Tipo_Veiculo.DisplayMember = "dsTipoVeiculo"
         cmb_Tipo_Veiculo.ValueMember = "cdTipoVeiculo"
+        cmb_Tipo_Veiculo.DataSource = lista
     End Sub
 
     Private Sub PopularComboBoxEspecieVeiculo()
@@ -265,7 +265,7 @@ Partial Public Class frm_Materiais_Dados_Veiculos_Novos
     End Sub
 
     Private Sub txt_NrCapacidade_Tracao_GotFocus(sender As Object, e As EventArgs) Handles txt_NrCapacidade_Tracao.GotFocus
-        ComFocus(Me, txt_NrCapacidade_Tracao, "Valor da Margem Mínima de Venda.", TeclasDeSeta.S)
+        ComFocus(Me, txt_NrCapacidade_Tracao, "Capacidade Tração.", TeclasDeSeta.S)
     End Sub
 
     Private Sub txt_NrCapacidade_Tracao_LostFocus(sender As Object, e As EventArgs) Handles txt_NrCapacidade_Tracao.LostFocus
