@@ -346,7 +346,10 @@ Public Class frm_Materiais_Desconto_Quantidade
                 ' A disabled Editar button marks a record being entered or edited. The same test
                 ' is used in Relatorio and FormClosing.
                 If btn_Editar.Enabled = False Then
-                    If MsgBox("Salvar Registro?", 36, My.Application.Info.Title) = 6 Then Gravar(0)
+                    If MsgBox("Salvar Registro?", 36, My.Application.Info.Title) = 6 Then
+                        Gravar(0)
+                        If btn_Salvar.Enabled Then Exit Sub
+                    End If
                 End If
             End If
             If Comando = 2 Then If TbMateriais_Desconto_Quantidade.State = 1 Then TbMateriais_Desconto_Quantidade.Close()
@@ -415,8 +418,8 @@ Public Class frm_Materiais_Desconto_Quantidade
 
     ''' <summary>
     ''' Renumbers this material's tiers 1..n after a delete. For example, items 1, 2, 4 become 1, 2,
-    ''' 3. The rows are read once into a client-side cursor, so each UPDATE is matched by the item
-    ''' number the row had before the loop started.
+    ''' 3. The rows are read in item order, so no new number reaches an item not yet renumbered and
+    ''' each UPDATE matches only the row it is for.
     ''' </summary>
     Private Sub Atualiza_Item()
         Try
@@ -427,7 +430,7 @@ Public Class frm_Materiais_Desconto_Quantidade
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
                 Sql = "SELECT * " &
                       "FROM DBO.TBL_MATERIAIS_DESCONTO_QUANTIDADE " &
-                      "WHERE (CD_MATERIAL = " & Val(ed_Material.Text) & ")"
+                      "WHERE (CD_MATERIAL = " & Val(ed_Material.Text) & ") ORDER BY CD_ITEM"
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, RsTmp, Sql)
                 Sql = String.Empty
                 If .RecordCount > 0 Then
@@ -568,6 +571,7 @@ Public Class frm_Materiais_Desconto_Quantidade
             Select Case frm_Nome
                 Case "CHAMOU_CADASTRO"
                     If Codigo_Pesquisado > 0 Then
+                        Alinha_Header()
                         Localizar()
                         Exit Sub
                     End If
