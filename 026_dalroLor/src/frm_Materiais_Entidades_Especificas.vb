@@ -425,7 +425,9 @@ Saida_Sub:
             st_Status.Text = "Pronto."
         Catch ex As Exception
             ' Trata a Exceção.
-            TbMateriais_Entidades_EspecificasItens.CancelUpdate()
+            If TbMateriais_Entidades_EspecificasItens.State = ADODB.ObjectStateEnum.adStateOpen Then
+                TbMateriais_Entidades_EspecificasItens.CancelUpdate()
+            End If
 
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name)
         End Try
@@ -516,6 +518,7 @@ Saida_Sub:
                 If btn_Editar.Enabled = False Then
                     If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then
                         Call Gravar(0)
+                        If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) = True Then Exit Sub
                     End If
                 End If
             End If
@@ -622,7 +625,7 @@ Saida_Sub:
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
-                Cmd_Sql = "SELECT * FROM DBO.SEL_MATERIAIS_ENTIDADES_ESPECIFICAS WHERE (CD_MATERIAL = " & Valor_Numerico_Sql(ed_Produto.Text) & ")"
+                Cmd_Sql = "SELECT * FROM DBO.SEL_MATERIAIS_ENTIDADES_ESPECIFICAS WHERE (CD_MATERIAL = " & Valor_Numerico_Sql(ed_Produto.Text) & ") ORDER BY CD_ITEM"
 
                 Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, TbAjuste, Cmd_Sql)
                 Cmd_Sql = String.Empty
@@ -799,6 +802,7 @@ Saida_Sub:
                 'Chamando este formulário no Cadastro de Produtos, executando a pesquisa do produto escolhido.
                 Case ("CHAMOU_CADASTRO")
                     If Codigo_Pesquisado > 0 Then
+                        Call Alinha_Header()
                         Call Localizar()
                         Exit Sub
                     End If
