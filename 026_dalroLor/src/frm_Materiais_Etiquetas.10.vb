@@ -73,8 +73,8 @@ Partial Public Class frm_Materiais_Etiquetas
     End Sub
 
     Private Async Function BaixarImagemCodigoBarra(caminho As String, enderecoBase As String) As Task(Of Byte())
-        Dim cliente As New HttpClient() With {.BaseAddress = New Uri(enderecoBase)}
-        Dim resposta As HttpResponseMessage = Await cliente.GetAsync(caminho)
+        Using cliente As New HttpClient() With {.BaseAddress = New Uri(enderecoBase)}
+        Using resposta As HttpResponseMessage = Await cliente.GetAsync(caminho)
 
         ' Any status other than 200 returns Nothing, so callers must handle a missing image.
         If resposta.StatusCode = HttpStatusCode.OK Then
@@ -92,6 +92,9 @@ Partial Public Class frm_Materiais_Etiquetas
 
             Return Convert.FromBase64String(Convert.ToBase64String(File.ReadAllBytes("Arquivos\\codigoBarra.png")))
         End If
+
+        End Using
+        End Using
 
         Return Nothing
     End Function
