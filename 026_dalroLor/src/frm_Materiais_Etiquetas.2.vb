@@ -58,8 +58,8 @@ Partial Public Class frm_Materiais_Etiquetas
          Return String.Empty
       End If
 
-      ' The list is not cleared here. Codes from earlier calls stay in the filter until the box is
-      ' emptied. Because this runs twice per search, each code is added twice.
+      ' The list is cleared here, so only the codes now in the box reach the filter.
+      MateriaisPesquisados.Clear()
       txt_Produto.Text.Split(";"c).ToList().ForEach(Sub(x) MateriaisPesquisados.Add(x))
 
       Dim Filtros As String = " AND CD_MATERIAL IN("
@@ -102,8 +102,8 @@ Partial Public Class frm_Materiais_Etiquetas
          ' begin with AND.
          sqlQueryFilial.AppendLine("CD_MATERIAL > 0")
          whereQuery.AppendLine("CD_MATERIAL > 0")
-         ' The range is added only when the final code is filled in.
-         If Trim(txt_CodProduto_Final.Text) <> "" Then
+         ' The range is added only when both the initial and the final codes are filled in.
+         If Trim(txt_CodProduto_Inicial.Text) <> "" And Trim(txt_CodProduto_Final.Text) <> "" Then
             sqlQueryFilial.AppendLine($" AND (CD_MATERIAL BETWEEN {ListaCodigos(txt_CodProduto_Inicial.Text)} AND {ListaCodigos(txt_CodProduto_Final.Text)})")
             whereQuery.AppendLine($" AND (CD_MATERIAL BETWEEN {ListaCodigos(txt_CodProduto_Inicial.Text)} AND {ListaCodigos(txt_CodProduto_Final.Text)})")
          End If
@@ -162,7 +162,7 @@ Partial Public Class frm_Materiais_Etiquetas
 
             If Not String.IsNullOrEmpty(Trim(txt_Tabela_Preco.Text)) Then
                joinTopQuery.AppendLine(
-               $"INNER JOIN (SELECT CD_MATERIAL AS TABELA_PRECO_CD_MATERIAL, CD_TABELA_PRECO AS TABELA_PRECO_CD_TABELA_PRECO, VL_UNITARIO AS TABELA_PRECO_VL_UNITARIO FROM TBL_TABELA_PRECOS_ITENS) AS TABELA_PRECO ON CD_MATERIAL = TABELA_PRECO.TABELA_PRECO_CD_MATERIAL AND TABELA_PRECO.TABELA_PRECO_CD_TABELA_PRECO = {ListaCodigos(txt_Tabela_Preco.Text)}")
+               $"INNER JOIN (SELECT CD_MATERIAL AS TABELA_PRECO_CD_MATERIAL, CD_TABELA_PRECO AS TABELA_PRECO_CD_TABELA_PRECO, VL_UNITARIO AS TABELA_PRECO_VL_UNITARIO FROM TBL_TABELA_PRECOS_ITENS) AS TABELA_PRECO ON CD_MATERIAL = TABELA_PRECO.TABELA_PRECO_CD_MATERIAL AND TABELA_PRECO.TABELA_PRECO_CD_TABELA_PRECO IN ({ListaCodigos(txt_Tabela_Preco.Text)})")
 
                ' This refers to the TABELA_PRECO alias, so it must stay in the same branch that
                ' adds that join.
@@ -177,10 +177,9 @@ Partial Public Class frm_Materiais_Etiquetas
          End If
 
          ' The change-date range applies only when the search is not limited to price-changed
-         ' products. Only the end date is checked, so the start date must also parse or CDate
-         ' throws.
+         ' products, and only when both the start and the end dates parse.
          If cmb_Somente_Produtos_Alteracao_VlVenda.SelectedIndex = 0 Then
-            If IsDate(txt_DtAlteracao_Fim.Text) Then
+            If IsDate(txt_DtAlteracao_Inicio.Text) And IsDate(txt_DtAlteracao_Fim.Text) Then
                ' Both sides are yyyy-MM-dd text, with style 23 on the column, so the BETWEEN
                ' compares as strings in date order whatever the user's culture.
                sqlQueryFilial.AppendLine(" AND (CONVERT(VARCHAR, DT_ATUALIZACAO_PESQUISA, 23) BETWEEN CONVERT(VARCHAR, '" & Format(CDate(txt_DtAlteracao_Inicio.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtAlteracao_Fim.Text), "yyyy-MM-dd") & "', 102))")
@@ -199,7 +198,7 @@ Partial Public Class frm_Materiais_Etiquetas
                sqlQueryFilial.AppendLine(" AND (CD_NOME_PROMOCAO IN (" & ListaCodigos(txt_Promocao.Text) & "))")
                whereQuery.AppendLine(" AND (CD_NOME_PROMOCAO IN (" & ListaCodigos(txt_Promocao.Text) & "))")
             End If
-            If IsDate(txt_DtFim.Text) Then
+            If IsDate(txt_DtInicio.Text) And IsDate(txt_DtFim.Text) Then
                sqlQueryFilial.AppendLine(" AND (DT_INICIO BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicio.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtFim.Text), "yyyy-MM-dd") & "', 102))")
             End If
          End If
