@@ -47,24 +47,23 @@ Partial Public Class frm_Materiais_Etiquetas
 
 		Dim where As String = String.Empty
 		Try
-			If IsDate(txt_DtAlteracao_Fim.Text) Then
+			If IsDate(txt_DtAlteracao_Inicio.Text) And IsDate(txt_DtAlteracao_Fim.Text) Then
 				' Both sides are compared as yyyy-mm-dd text (style 23 on the column), which sorts
 				' like the dates themselves, and BETWEEN includes both end days. The range applies
-				' only when the end date parses, and then the start date must parse too. Only
-				' history rows whose price actually changed count.
+				' only when both dates parse. Only history rows whose price actually changed count.
 				where =
 					"WHERE (CONVERT(VARCHAR, DT_ATUALIZACAO, 23) BETWEEN " &
 				  "CONVERT(VARCHAR, '" & Format(CDate(txt_DtAlteracao_Inicio.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtAlteracao_Fim.Text), "yyyy-MM-dd") & "', 102))  AND VL_ANTERIOR <> VL_ATUALIZADO"
 			End If
 
-			' Without a valid end date there is no WHERE, and every material with any history row
+			' Without two valid dates there is no WHERE, and every material with any history row
 			' is returned. GROUP BY lists each code once.
 			query.AppendLine(String.Format("SELECT CD_MATERIAL FROM TBL_MATERIAIS_HISTORICO_MARKUP {0} GROUP BY CD_MATERIAL ", where))
 			Return repositorio.BuscarTodosPorQuery(Of Integer)(query.ToString())
 		Catch ex As Exception
 			' Failures reach the caller as an exception, where FiltroProdutosComAlteracaoDePreco
 			' reports them.
-			Throw New Exception()
+			Throw
 		End Try
 	End Function
 
@@ -192,6 +191,7 @@ Partial Public Class frm_Materiais_Etiquetas
 	End Sub
 
 	Private Sub Get_NFEntrada()
+		Dim _Rst_Rotina As ADODB.Recordset = Nothing
 		Try
 			' Several invoice codes can be typed separated by ";". The check removes the
 			' separators, and the query turns them into commas, so "12;15" becomes IN (12,15).
@@ -205,7 +205,7 @@ Partial Public Class frm_Materiais_Etiquetas
 			Dim _Qtde As String = 0
 			Dim flag_Produto_Sem_Quantidade As Boolean = False
 
-			Dim _Rst_Rotina As New ADODB.Recordset
+			_Rst_Rotina = New ADODB.Recordset
 			Dim _Cmd_Insert As String
 
 			With _Rst_Rotina
@@ -291,8 +291,8 @@ Partial Public Class frm_Materiais_Etiquetas
 								  "CD_MATERIAL, " &
 								  Codigo_Usuario & ", " &
 								  (_Rst_Rotina.Fields("CD_ITEM").Value) & ", " &
-								  IIf(IsNumeric(_Rst_Rotina.Fields("CD_LOTE").Value), (_Rst_Rotina.Fields("CD_LOTE").Value), "NULL") & ", '" &
-								  IIf(Not IsDBNull(_Rst_Rotina.Fields("DS_LOTE").Value), Replace(Convert.ToString(_Rst_Rotina.Fields("DS_LOTE").Value), "'", "''"), "NULL") & "', " &
+								  IIf(IsNumeric(_Rst_Rotina.Fields("CD_LOTE").Value), (_Rst_Rotina.Fields("CD_LOTE").Value), "NULL") & ", " &
+								  IIf(Not IsDBNull(_Rst_Rotina.Fields("DS_LOTE").Value), "'" & Replace(Convert.ToString(_Rst_Rotina.Fields("DS_LOTE").Value), "'", "''") & "'", "NULL") & ", " &
 								  "CD_CODBARRA, " &
 								  "CD_IDENTIFICACAO, " &
 								  "CD_INTELIGENTE, " &
@@ -324,6 +324,7 @@ Partial Public Class frm_Materiais_Etiquetas
 		Catch ex As Exception
 			Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " &
 									   System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+			If _Rst_Rotina IsNot Nothing AndAlso _Rst_Rotina.State <> ADODB.ObjectStateEnum.adStateClosed Then _Rst_Rotina.Close()
 		End Try
 	End Sub
 
@@ -392,6 +393,7 @@ Partial Public Class frm_Materiais_Etiquetas
 	''' stored in CD_NF_VENDA, and only NR_QUANTIDADE sets the quantity.
 	''' </summary>
 	Private Sub Get_NFVenda()
+		Dim _Rst_Rotina As ADODB.Recordset = Nothing
 		Try
 			If Not IsNumeric(txt_NFVenda.Text.Replace(";", String.Empty)) Then Exit Sub
 
@@ -402,7 +404,7 @@ Partial Public Class frm_Materiais_Etiquetas
 			frm_Principal.st_Status.Text = "Aguarde... Pesquisando NF Venda."
 			Application.DoEvents()
 
-			Dim _Rst_Rotina As New ADODB.Recordset
+			_Rst_Rotina = New ADODB.Recordset
 			Dim _Cmd_Insert As String
 
 			With _Rst_Rotina
@@ -471,8 +473,8 @@ Partial Public Class frm_Materiais_Etiquetas
 									  "CD_MATERIAL, " &
 									  Codigo_Usuario & ", " &
 									  (.Fields("CD_ITEM").Value) & ", " &
-									  IIf(IsNumeric(.Fields("CD_LOTE").Value), (.Fields("CD_LOTE").Value), "NULL") & ", '" &
-									  IIf(Not IsDBNull(.Fields("DS_LOTE").Value), Replace(Convert.ToString(.Fields("DS_LOTE").Value), "'", "''"), "NULL") & "', " &
+									  IIf(IsNumeric(.Fields("CD_LOTE").Value), (.Fields("CD_LOTE").Value), "NULL") & ", " &
+									  IIf(Not IsDBNull(.Fields("DS_LOTE").Value), "'" & Replace(Convert.ToString(.Fields("DS_LOTE").Value), "'", "''") & "'", "NULL") & ", " &
 									  "CD_CODBARRA, " &
 									  "CD_IDENTIFICACAO, " &
 									  "CD_INTELIGENTE, " &
@@ -508,6 +510,7 @@ Partial Public Class frm_Materiais_Etiquetas
 		Catch ex As Exception
 			Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " &
 									   System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+			If _Rst_Rotina IsNot Nothing AndAlso _Rst_Rotina.State <> ADODB.ObjectStateEnum.adStateClosed Then _Rst_Rotina.Close()
 		End Try
 	End Sub
 
