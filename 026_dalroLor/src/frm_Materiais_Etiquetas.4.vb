@@ -37,6 +37,7 @@ Partial Public Class frm_Materiais_Etiquetas
     ''' </summary>
     Private Sub Get_NFOutras(ByVal filtros As StringBuilder)
 
+        Dim TbDocumento As New Recordset
         Try
 
             ' Verifica se existe NF Outras
@@ -48,7 +49,6 @@ Partial Public Class frm_Materiais_Etiquetas
 
             Dim Qtd As String = 0
             Dim Criar_Qtd_Conforme_Nota As Boolean = False
-            Dim TbDocumento As New Recordset
 
             ' Abre Tabela
             With TbDocumento
@@ -122,7 +122,7 @@ Partial Public Class frm_Materiais_Etiquetas
                             ' DS_UNIDADE, and X_IMPRIMIR starts at 1, so new rows come in ticked.
                             ' Apostrophes in DS_LOTE are doubled to keep the literal closed.
                             ' Replace turns a decimal comma into a point, so "2,5" is sent as 2.5.
-                            sql.AppendLine(("SELECT                               " & .Fields("CD_NOTA").Value & ", CD_MATERIAL, " & Variaveis.Codigo_Usuario & ", " & .Fields("CD_ITEM").Value & ", " & IIf(IsNumeric(.Fields("CD_LOTE").Value), .Fields("CD_LOTE").Value, "NULL") & ", '" & IIf(IsDBNull(.Fields("DS_LOTE").Value) = False, Convert.ToString(.Fields("DS_LOTE").Value).Replace("'", "''"), "NULL") & "', CD_CODBARRA, CD_IDENTIFICACAO, CD_INTELIGENTE, CD_UNIDADE, DS_ABREVIATURA, DS_MATERIAL, DS_LOCALIZACAO_ESTOQUE, DS_LOCALIZACAO_ESTOQUE_CADASTRO, DS_GRUPO, DS_SUBGRUPO, 1,          VL_VENDA, " & Replace(Qtd, ",", ".") & " ,DS_CODBARRA FROM DBO.SEL_MATERIAIS WHERE (CD_MATERIAL = " & txt_Produto.Text & ")"))
+                            sql.AppendLine(("SELECT                               " & .Fields("CD_NOTA").Value & ", CD_MATERIAL, " & Variaveis.Codigo_Usuario & ", " & .Fields("CD_ITEM").Value & ", " & IIf(IsNumeric(.Fields("CD_LOTE").Value), .Fields("CD_LOTE").Value, "NULL") & ", " & IIf(IsDBNull(.Fields("DS_LOTE").Value) = False, "'" & Convert.ToString(.Fields("DS_LOTE").Value).Replace("'", "''") & "'", "NULL") & ", CD_CODBARRA, CD_IDENTIFICACAO, CD_INTELIGENTE, CD_UNIDADE, DS_ABREVIATURA, DS_MATERIAL, DS_LOCALIZACAO_ESTOQUE, DS_LOCALIZACAO_ESTOQUE_CADASTRO, DS_GRUPO, DS_SUBGRUPO, 1,          VL_VENDA, " & Replace(Qtd, ",", ".") & " ,DS_CODBARRA FROM DBO.SEL_MATERIAIS WHERE (CD_MATERIAL = " & txt_Produto.Text & ")"))
 
                             ' If the material is not in SEL_MATERIAIS, the SELECT returns nothing
                             ' and no row is inserted, with no error.
@@ -149,6 +149,7 @@ Partial Public Class frm_Materiais_Etiquetas
             ' Rows inserted before an error stay in TMP_MATERIAIS_ETIQUETAS. No transaction wraps
             ' the loop.
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+            If TbDocumento IsNot Nothing AndAlso TbDocumento.State = 1 Then TbDocumento.Close()
 
         End Try
 
@@ -197,6 +198,7 @@ Partial Public Class frm_Materiais_Etiquetas
     ''' </summary>
     Private Sub Get_Pedidos()
 
+        Dim TbDocumento As New Recordset
         Try
 
             ' Verifica se existe Pedidos
@@ -210,7 +212,6 @@ Partial Public Class frm_Materiais_Etiquetas
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Pedido de Venda."
             Application.DoEvents()
 
-            Dim TbDocumento As New Recordset
             Dim Sql As String
 
             ' Abre Tabela
@@ -292,7 +293,7 @@ Partial Public Class frm_Materiais_Etiquetas
                                                                     " " & Variaveis.Codigo_Usuario & ", " &
                                                                     " " & .Fields("CD_ITEM").Value & ", " &
                                                                     " " & IIf(IsNumeric(.Fields("CD_LOTE").Value), .Fields("CD_LOTE").Value, "NULL") & ", " &
-                                                                    " '" & IIf(IsDBNull(.Fields("DS_LOTE").Value) = False, Convert.ToString(.Fields("DS_LOTE").Value).Replace("'", "''"), "NULL") & "', " &
+                                                                    " " & IIf(IsDBNull(.Fields("DS_LOTE").Value) = False, "'" & Convert.ToString(.Fields("DS_LOTE").Value).Replace("'", "''") & "'", "NULL") & ", " &
                                                                     " CD_CODBARRA, " &
                                                                     " CD_IDENTIFICACAO, " &
                                                                     " CD_INTELIGENTE, " &
@@ -330,6 +331,7 @@ Partial Public Class frm_Materiais_Etiquetas
         Catch ex As Exception
 
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+            If TbDocumento IsNot Nothing AndAlso TbDocumento.State = 1 Then TbDocumento.Close()
 
         End Try
 
@@ -513,10 +515,10 @@ Partial Public Class frm_Materiais_Etiquetas
             ' Desabilita o Tabstop dos MadesTextbox
             Dim Controles = calviFen.Configuracoes.Configuracao.Obter_Controles(Of Control)(Me)
             Dim Lista = From Campo In Controles
-                        Where TypeName(Campo) = "Button" And
-                              TypeName(Campo) = "LinkLabel" And
-                              TypeName(Campo) = "Panel" And
-                              TypeName(Campo) = "GroupBox" And
+                        Where TypeName(Campo) = "Button" Or
+                              TypeName(Campo) = "LinkLabel" Or
+                              TypeName(Campo) = "Panel" Or
+                              TypeName(Campo) = "GroupBox" Or
                               TypeName(Campo) = "TabControl"
 
             Dim Dados = (From x In Lista Order By x.TabIndex).ToList()
