@@ -107,7 +107,7 @@ Partial Public Class frm_Materiais_Etiquetas
             End If
 
             Dim Ds_Codigo_Material As String = ""
-            Dim oArquivo As StreamReader = IO.File.OpenText(Ds_Arquivo)
+            Using oArquivo As StreamReader = IO.File.OpenText(Ds_Arquivo)
             ' The first line is read before the loop and the next one at its end, so an empty file
             ' runs no insert and only the barcode update and grid reload follow.
             Dim Conteudo_Linha As String = oArquivo.ReadLine()
@@ -173,6 +173,7 @@ Partial Public Class frm_Materiais_Etiquetas
 
                 Conteudo_Linha = oArquivo.ReadLine()
             End While
+            End Using
 
             ' Barcodes missing in the catalogue come in as NULL; only this user's rows are turned
             ' into empty text.
@@ -450,7 +451,7 @@ Partial Public Class frm_Materiais_Etiquetas
     End Sub
 
     Private Sub txt_CodProduto_Final_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_CodProduto_Final.Validating
-        If Not txt_CodProduto_Inicial.Text = txt_DescCampo Then txt_CodProduto_Final.Text = txt_CodProduto_Inicial.Text
+        If Trim(txt_CodProduto_Final.Text) = "" AndAlso Not txt_CodProduto_Inicial.Text = txt_DescCampo Then txt_CodProduto_Final.Text = txt_CodProduto_Inicial.Text
     End Sub
 
     Private Sub txt_CodBarras_GotFocus(sender As System.Object, e As System.EventArgs) Handles txt_CodBarras.GotFocus
