@@ -260,8 +260,8 @@ Partial Public Class frm_Materiais_Etiquetas
         Call SemFocus(Me, txt_Pedido, 1)
     End Sub
     ''' <summary>
-    ''' Order lookup against SEL_PEDIDOS. The typed value is matched to CD_LANCAMENTO, not
-    ''' CD_PEDIDO.
+    ''' Order lookup against SEL_PEDIDOS. The typed value is matched to CD_PEDIDO, the code the
+    ''' order search fills in and Get_Pedidos reads.
     ''' </summary>
     Private Sub txt_Pedido_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Pedido.Validating
         Try
@@ -277,7 +277,7 @@ Partial Public Class frm_Materiais_Etiquetas
                     .ActiveConnection = CnBanco
                     .CursorLocation = CursorLocationEnum.adUseClient
                     sSql = "SELECT CD_PEDIDO, DT_EMISSAO, DS_CLIENTE FROM DBO.SEL_PEDIDOS" & _
-                           " WHERE CD_LANCAMENTO = " & txt_Pedido.Text
+                           " WHERE CD_PEDIDO = " & txt_Pedido.Text
 
                     Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, RecordSet, sSql)
 
@@ -286,9 +286,6 @@ Partial Public Class frm_Materiais_Etiquetas
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_Pedido, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
                     Else
-                        ' After a match the box holds CD_PEDIDO, a different column from the one
-                        ' searched. A later validation of this box queries CD_LANCAMENTO with
-                        ' whatever value the box then holds.
                         txt_Pedido.Text = .Fields("CD_PEDIDO").Value
                         ' CDate needs a non-null DT_EMISSAO. The date shows day first, for example
                         ' "05/03/2021".
@@ -339,8 +336,8 @@ Partial Public Class frm_Materiais_Etiquetas
     Private Sub txt_NrEtiquetas_LostFocus(sender As Object, e As System.EventArgs) Handles txt_NrEtiquetas.LostFocus
         Call SemFocus(Me, txt_NrEtiquetas, 1)
     End Sub
-    Private Sub txt_NrEtiquetas_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_NrEtiquetas.Validating
-        If txt_NrEtiquetas_Branco.Text = "" Then txt_NrEtiquetas_Branco.Text = 0
+    Private Sub txt_NrEtiquetas_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_NrEtiquetas.Validating, txt_NrEtiquetas_Branco.Validating
+        If sender.Text = "" Then sender.Text = 0
     End Sub
 
     Private Sub txt_Localizacao_Estoque_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Localizacao_Estoque.GotFocus
