@@ -330,6 +330,8 @@ Partial Public Class frm_Materiais_Etiquetas
 
     Private Sub Importar_Produtos_Coletor(Ds_Arquivo As String)
 
+        Dim VSinN_Linhas As StreamReader = Nothing
+
         Try
 
             ' A missing file only shows a message. Nothing is deleted or imported.
@@ -343,7 +345,6 @@ Partial Public Class frm_Materiais_Etiquetas
                 If MsgBox("Confirma Importar Arquivo do Coletor?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.No Then Exit Sub
 
                 Dim VNmProdutos As String = ""
-                Dim VSinN_Linhas As StreamReader
                 Dim VSin_Linhas As String
 
                 VSinN_Linhas = File.OpenText(Ds_Arquivo)
@@ -396,9 +397,9 @@ Partial Public Class frm_Materiais_Etiquetas
                             VNmProdutos = "CD_CODBARRA = '" + VCd_CodBarras + "'"
                             ' If the barcode is already in the table, the quantity is added, not
                             ' replaced. Two file lines for the same barcode with 3 and 2 give 5.
-                            If Funcoes.Busca_Count("TMP_MATERIAIS_ETIQUETAS", VNmProdutos) > 0 Then
+                            If Funcoes.Busca_Count("TMP_MATERIAIS_ETIQUETAS", VNmProdutos & " AND CD_USUARIO = " & Variaveis.Codigo_Usuario) > 0 Then
                                 CnBanco.Execute("UPDATE TMP_MATERIAIS_ETIQUETAS SET NR_QUANTIDADE = (NR_QUANTIDADE +  " & Replace(VNr_Quantidade, ",", ".") & "), " &
-                                                " CD_USUARIO = " & Variaveis.Codigo_Usuario & " WHERE CD_CODBARRA = '" & VCd_CodBarras & "'")
+                                                " CD_USUARIO = " & Variaveis.Codigo_Usuario & " WHERE CD_CODBARRA = '" & VCd_CodBarras & "' AND CD_USUARIO = " & Variaveis.Codigo_Usuario)
                             Else
                                 ' Product data is copied from SEL_MATERIAIS by barcode. A barcode
                                 ' that matches no product inserts nothing and is not counted as
@@ -438,6 +439,7 @@ Partial Public Class frm_Materiais_Etiquetas
 
             End If
         Catch ex As Exception
+            If VSinN_Linhas IsNot Nothing Then VSinN_Linhas.Close()
             Call Procedures.Trata_Erros(ex.Message + vbCrLf + "Natureza do Evento: " + System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
 
