@@ -213,6 +213,7 @@ Partial Public Class frm_Materiais_Etiquetas
                     Next
 
                 End If
+                If rst_Carrega_Etiquetas.State = 1 Then rst_Carrega_Etiquetas.Close()
                 If .State = 1 Then .Close()
                 rst_Atualizar = Nothing
             End With
