@@ -221,6 +221,7 @@ Public Class frm_Materiais_FCI
     Private Sub Cancelar()
         Try
             If IsNumeric(lbl_ID.Text) Then
+                Codigo_Pesquisado = lbl_ID.Text
                 Call Localizar()
             Else
                 Call Type_Cast(Me)
@@ -335,6 +336,7 @@ Public Class frm_Materiais_FCI
                 Codigo_Pesquisado = lbl_ID.Text
                 Call Localizar()
             Else
+                Codigo_Pesquisado = lbl_ID.Text
                 Call Localizar()
             End If
 
@@ -343,7 +345,7 @@ Public Class frm_Materiais_FCI
         Catch ex As Exception
             ' Discards a pending AddNew or field changes so the recordset is not left in edit mode
             ' after a failed save.
-            TbFicha_Tecnica_Itens.CancelUpdate()
+            If TbFicha_Tecnica_Itens.State = 1 AndAlso Not TbFicha_Tecnica_Itens.BOF AndAlso Not TbFicha_Tecnica_Itens.EOF Then TbFicha_Tecnica_Itens.CancelUpdate()
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -421,7 +423,10 @@ Public Class frm_Materiais_FCI
             If Comando = 0 Then
                 If btn_Novo.Enabled = False Then Exit Sub
                 If btn_Editar.Enabled = False Then
-                    If MsgBox("Salvar Registro?", MsgBoxStyle.Question + vbYesNo, My.Application.Info.Title) = vbYes Then Call Gravar(0)
+                    If MsgBox("Salvar Registro?", MsgBoxStyle.Question + vbYesNo, My.Application.Info.Title) = vbYes Then
+                        Call Gravar(0)
+                        If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) = True Then Exit Sub
+                    End If
                 End If
             End If
 
@@ -509,7 +514,7 @@ Public Class frm_Materiais_FCI
 
                 ' Row 0 is selected by default after binding, so it is deselected before the
                 ' remembered row is selected. A remembered index of 0 needs no change.
-                If Linha_Atual > 0 Then
+                If Linha_Atual > 0 And Linha_Atual < dgv_Detalhamento.RowCount Then
 
                     dgv_Detalhamento.Rows(0).Selected = False
                     dgv_Detalhamento.Rows(Linha_Atual).Selected = True
