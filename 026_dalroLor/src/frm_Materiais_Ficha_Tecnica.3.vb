@@ -467,7 +467,9 @@ Partial Public Class frm_Materiais_Ficha_Tecnica
 
             ' Drops the pending field changes so the recordset is not left in the middle of an
             ' edit.
-            TbFicha_Tecnica_Itens.CancelUpdate()
+            If TbFicha_Tecnica_Itens.State <> 0 AndAlso Not TbFicha_Tecnica_Itens.BOF AndAlso Not TbFicha_Tecnica_Itens.EOF Then
+                TbFicha_Tecnica_Itens.CancelUpdate()
+            End If
 
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
 
