@@ -369,7 +369,7 @@ Partial Public Class frm_Materiais_Ficha_Tecnica
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
                 '## Monta o SQL de Pesquisa ...
-                Dim SQL As String = "SELECT * FROM DBO.TBL_MATERIAIS_FICHA_TECNICA WHERE (CD_MATERIAL = " + CStr(Val(ed_Material.Text)) + ")"
+                Dim SQL As String = "SELECT * FROM DBO.TBL_MATERIAIS_FICHA_TECNICA WHERE (CD_MATERIAL = " + CStr(Val(ed_Material.Text)) + ") ORDER BY CD_ITEM"
 
                 '## Executa a Pesquisa ...
                 Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, TbAtualiza, SQL)
@@ -385,8 +385,8 @@ Partial Public Class frm_Materiais_Ficha_Tecnica
                     .MoveFirst()
                     ' The recordset is read client side, so the UPDATEs sent through CnBanco do
                     ' not change the values being walked. Each UPDATE matches the number as it was
-                    ' read. For example, lines numbered 1, 2, 4 become 1, 2, 3, in the order the
-                    ' database returns them.
+                    ' read. For example, lines numbered 1, 2, 4 become 1, 2, 3, read in ascending
+                    ' order of their current item number.
                     While .EOF = False
                         '## Atualiza o Item caso exista uma variação na ordem de exibição .
                         Call CnBanco.Execute("UPDATE DBO.TBL_MATERIAIS_FICHA_TECNICA SET CD_ITEM = " + CStr(CD_ITEM) + " WHERE (CD_MATERIAL = " + CStr(Val(ed_Material.Text)) + ") AND (CD_ITEM = " & .Fields("CD_ITEM").Value & ")")
