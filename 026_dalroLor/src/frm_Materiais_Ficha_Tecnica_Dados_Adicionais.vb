@@ -398,7 +398,7 @@ Public Class frm_Materiais_Ficha_Tecnica_Dados_Adicionais
         Catch ex As Exception
             ' Discards the field edits still pending on the recordset, so a failed Update does not
             ' leave them for the next save.
-            Tb_DadosAdicionais.CancelUpdate()
+            If Tb_DadosAdicionais.State = 1 AndAlso Not Tb_DadosAdicionais.BOF AndAlso Not Tb_DadosAdicionais.EOF Then Tb_DadosAdicionais.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -639,6 +639,10 @@ Public Class frm_Materiais_Ficha_Tecnica_Dados_Adicionais
                             Exit Sub
                         Case vbYes
                             Call Gravar(0)
+                            If btn_Salvar.Enabled = True Then
+                                e.Cancel = True
+                                Exit Sub
+                            End If
                         Case vbNo
                             frm_Principal.ErrorProvider.Clear()
                             ' When the MDI parent is closing, the form is disposed right away
@@ -647,10 +651,10 @@ Public Class frm_Materiais_Ficha_Tecnica_Dados_Adicionais
                     End Select
                 End If
 
-                frm_Principal.ErrorProvider.Clear()
                 ' Closing is cancelled when Verifica_ErrorProvider reports a pending error on this
                 ' form.
                 e.Cancel = Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider)
+                If Not e.Cancel Then frm_Principal.ErrorProvider.Clear()
             End If
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
