@@ -343,7 +343,7 @@ Public Class frm_Materiais_Ficha_Tecnica_Tabela_Consumo
         Catch Ex As Exception
             ' Discards pending field changes so the recordset isn't left mid-edit after a failed
             ' save.
-            TbTabela_Consumo.CancelUpdate()
+            If TbTabela_Consumo.State = 1 AndAlso Not TbTabela_Consumo.BOF AndAlso Not TbTabela_Consumo.EOF Then TbTabela_Consumo.CancelUpdate()
             Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name)
         End Try
     End Sub
@@ -417,10 +417,8 @@ Public Class frm_Materiais_Ficha_Tecnica_Tabela_Consumo
                 End If
             End If
 
-            If Comando = 2 Then
-                ' Closing forces Gravar to reopen on the table and use AddNew for the next record.
-                If TbTabela_Consumo.State = 1 Then TbTabela_Consumo.Close()
-            End If
+            ' Closing forces Gravar to reopen on the table and use AddNew for the next record.
+            If TbTabela_Consumo.State = 1 Then TbTabela_Consumo.Close()
 
             Call Type_Cast(Me)
             Call Controla_Botoes(1)
@@ -466,9 +464,13 @@ Public Class frm_Materiais_Ficha_Tecnica_Tabela_Consumo
                             Exit Sub
 
                         Case MsgBoxResult.Yes
-                            ' After saving, the close still depends on whether validation errors
-                            ' remain.
+                            ' After saving, the form stays open if the save did not complete or
+                            ' validation errors remain.
                             Call Gravar(0)
+                            If btn_Salvar.Enabled = True Then
+                                e.Cancel = True
+                                Exit Sub
+                            End If
                             GoTo VerificaErro
 
                         Case MsgBoxResult.No
