@@ -304,7 +304,7 @@ Public Class frm_Materiais_Ficha_Tecnica_Tabela_Consumo_Itens
         Catch ex As Exception
             ' Discards a pending AddNew or field edits so a failed save does not leave a
             ' half-written row in the recordset.
-            TbTabela_Consumo_Itens.CancelUpdate()
+            If TbTabela_Consumo_Itens.State = 1 AndAlso Not TbTabela_Consumo_Itens.BOF AndAlso Not TbTabela_Consumo_Itens.EOF Then TbTabela_Consumo_Itens.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
     End Sub
@@ -376,9 +376,9 @@ Public Class frm_Materiais_Ficha_Tecnica_Tabela_Consumo_Itens
                     If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then Call Gravar(0)
                 End If
             End If
-            ' Only Comando 2 closes the recordset. Comando 0 is the user's Novo and may first
-            ' offer to save.
-            If Comando = 2 And TbTabela_Consumo_Itens.State = 1 Then TbTabela_Consumo_Itens.Close()
+            ' Comando 0 and Comando 2 close the recordset so the next save reopens it on the table.
+            ' Comando 0 is the user's Novo and may first offer to save.
+            If (Comando = 0 Or Comando = 2) And TbTabela_Consumo_Itens.State = 1 Then TbTabela_Consumo_Itens.Close()
             Call Type_Cast(Me)
             Call Formata_Campos()
             Call Controla_Botoes(1)
@@ -453,7 +453,8 @@ Public Class frm_Materiais_Ficha_Tecnica_Tabela_Consumo_Itens
                 .ActiveConnection = ConexaoBd.cnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
                 SQL = "SELECT * FROM DBO.TBL_MATERIAIS_TABELA_CONSUMO_ITENS" _
-                    & " WHERE (CD_TABELA = " & CLng(Val(Me.ed_Material.Text)) & ")"
+                    & " WHERE (CD_TABELA = " & CLng(Val(Me.ed_Material.Text)) & ")" _
+                    & " ORDER BY CD_ITEM"
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbAuxiliar, SQL) : SQL = vbNullString
                 If .RecordCount > 0 Then
                     Dim CoD_Item_Novo As Integer = 1
@@ -575,9 +576,11 @@ Public Class frm_Materiais_Ficha_Tecnica_Tabela_Consumo_Itens
             Select Case frm_Nome
                 Case "CHAMOU_CADASTRO"
                     ' When opened from another screen with a code, Localizar loads the header, the
-                    ' grid and the record, and the rest is skipped.
+                    ' grid and the record after the grid columns are set up.
                     If Codigo_Pesquisado > 0 Then
+                        Call Alinha_Header()
                         Call Localizar()
+                        Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
                         Exit Sub
                     End If
             End Select
@@ -626,6 +629,10 @@ Public Class frm_Materiais_Ficha_Tecnica_Tabela_Consumo_Itens
                             Exit Sub
                         Case MsgBoxResult.Yes
                             Call Gravar(0)
+                            If btn_Salvar.Enabled = True Then
+                                e.Cancel = True
+                                Exit Sub
+                            End If
                         Case MsgBoxResult.No
                             frm_Principal.ErrorProvider.Clear()
                             ' When the MDI parent is closing, the form is disposed here after the
