@@ -358,7 +358,7 @@ Public Class frm_Materiais_Forma_Pagamento_Autorizada
         Catch Ex As Exception
             ' Discards a pending AddNew or field edits, so the shared recordset is not left
             ' mid-edit for the next save.
-            TbEntidades_Dependentes.CancelUpdate()
+            If TbEntidades_Dependentes.State = ObjectStateEnum.adStateOpen AndAlso Not TbEntidades_Dependentes.BOF AndAlso Not TbEntidades_Dependentes.EOF Then TbEntidades_Dependentes.CancelUpdate()
             Call Procedures.Trata_Erros(Ex.Message + ControlChars.NewLine + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -431,7 +431,10 @@ Public Class frm_Materiais_Forma_Pagamento_Autorizada
                 ' Controla_Botoes(1) and (3) disable it. The same test appears in Relatorio and
                 ' FormClosing.
                 If btn_Editar.Enabled = False Then
-                    If MsgBox("Salvar Registro?", vbQuestion + vbYesNo, My.Application.Info.Title) = vbYes Then Call Gravar(0)
+                    If MsgBox("Salvar Registro?", vbQuestion + vbYesNo, My.Application.Info.Title) = vbYes Then
+                        Call Gravar(0)
+                        If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) = True Then Exit Sub
+                    End If
                 End If
             End If
             If Comando = 2 Then
@@ -523,7 +526,7 @@ Public Class frm_Materiais_Forma_Pagamento_Autorizada
             End With
 
             Dim Codigo_Material As Long = CLng(ed_Entidade.Text)
-            Dim Instrucao_SQL As String = "SELECT * FROM DBO.TBL_MATERIAIS_FORMA_PAGAMENTO_AUTORIZADAS WHERE (CD_MATERIAL = " & Codigo_Material.ToString() & ")"
+            Dim Instrucao_SQL As String = "SELECT * FROM DBO.TBL_MATERIAIS_FORMA_PAGAMENTO_AUTORIZADAS WHERE (CD_MATERIAL = " & Codigo_Material.ToString() & ") ORDER BY CD_ITEM"
             Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbAux, Instrucao_SQL)
             Instrucao_SQL = String.Empty
 
