@@ -150,13 +150,13 @@ Public Class frm_Materiais_Formas
   End Sub
   ''' <summary>
   ''' The report filters on the code, so an unsaved record is saved first. If saving was not
-  ''' possible, the code stays non-numeric and no report is built.
+  ''' possible, no record exists for the code and no report is built.
   ''' </summary>
   Private Sub Relatorio()
     Try
       If Not IsNumeric(txt_Codigo.Text) Then
         Call Gravar(0)
-        If Not IsNumeric(txt_Codigo.Text) Then Exit Sub
+        If Not IsNumeric(txt_Codigo.Text) OrElse Verifica_Existe(txt_Codigo.Text, "TBL_MATERIAIS_FORMAS", "CD_FORMA", 0) = False Then Exit Sub
       Else
         If TbPermissoes.Fields("X_ALTERAR").Value = True Then
           ' A disabled edit button while X_ALTERAR is granted means the form is in new or edit
@@ -301,7 +301,7 @@ Public Class frm_Materiais_Formas
       frm_Principal.st_Status.Text = "Pronto."
     Catch Exc As Exception
       ' Discards the pending AddNew or field changes so the recordset is not left in edit mode.
-      TbFormas.CancelUpdate()
+      If TbFormas.State = ADODB.ObjectStateEnum.adStateOpen AndAlso Not TbFormas.BOF AndAlso Not TbFormas.EOF Then TbFormas.CancelUpdate()
       Call Trata_Erros(Exc.Message & vbCrLf _
 	& "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
     End Try
@@ -359,6 +359,7 @@ Public Class frm_Materiais_Formas
       If frm_Chamou <> "CHAMOU_CADASTRO" And frm_Nome <> "CHAMOU_CADASTRO" Then If Me.ActiveControl IsNot Nothing Then txt_DescCampo = Me.ActiveControl.Text
       ' Switches to view mode and logs differences against the previous snapshot.
       Call Controla_Botoes(4)
+      Call Loading_Fim(False)
       frm_Principal.st_Status.Text = "Pronto."
     Catch Exc As Exception
       Call Trata_Erros(Exc.Message & vbCrLf _
@@ -375,6 +376,7 @@ Public Class frm_Materiais_Formas
         If btn_Novo.Enabled = False Then Exit Sub
         If btn_Editar.Enabled = False AndAlso MsgBox("Salvar Registro?", vbQuestion + vbYesNo, My.Application.Info.Title) = vbYes Then
           Call Gravar(0)
+          If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) = True Then Exit Sub
         End If
       End If
       ' After a delete, the open recordset still points at the removed row and must not be reused.
