@@ -463,7 +463,7 @@ Public Class frm_Materiais_Fornecedor
         Catch ex As Exception
             ' Discards the pending AddNew or field changes so the recordset is not left in the
             ' middle of an edit.
-            TbMateriais_FornecedorItens.CancelUpdate()
+            If TbMateriais_FornecedorItens.State = ADODB.ObjectStateEnum.adStateOpen AndAlso Not TbMateriais_FornecedorItens.BOF AndAlso Not TbMateriais_FornecedorItens.EOF Then TbMateriais_FornecedorItens.CancelUpdate()
 
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza Do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
@@ -650,7 +650,7 @@ Public Class frm_Materiais_Fornecedor
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = 3
 
-                sSQL = "SELECT * FROM DBO.TBL_MATERIAIS_FORNECEDOR WHERE (CD_MATERIAL = " & ed_Material.Text & ")"
+                sSQL = "SELECT * FROM DBO.TBL_MATERIAIS_FORNECEDOR WHERE (CD_MATERIAL = " & ed_Material.Text & ") ORDER BY CD_ITEM"
                 Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst, sSQL)
                 sSQL = String.Empty
                 If .RecordCount > 0 Then
@@ -769,11 +769,11 @@ Public Class frm_Materiais_Fornecedor
     Private Sub frm_Materiais_Fornecedor_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         Try
             ' When another screen opens this one with a code, the record is loaded directly.
-            ' Localizar loads the header and grid itself, and the header alignment and maximize
-            ' below are skipped.
+            ' Localizar loads the header and grid itself, and the maximize below is skipped.
             Select Case frm_Nome
                 Case "CHAMOU_CADASTRO"
                     If Codigo_Pesquisado > 0 Then
+                        Call Alinha_Header()
                         Call Localizar()
                         Exit Sub
                     End If
@@ -1015,7 +1015,11 @@ Public Class frm_Materiais_Fornecedor
     End Sub
 
     Private Sub txt_CodProduto_GotFocus(sender As Object, e As EventArgs) Handles txt_CodProduto.GotFocus, txtNomeProdutoFornecedor.GotFocus
-        Call ComFocus(Me, txt_CodProduto, "Código do Material no Fornecedor.", 0)
+        If sender Is txtNomeProdutoFornecedor Then
+            Call ComFocus(Me, txtNomeProdutoFornecedor, "Nome do Produto no Fornecedor.", 0)
+        Else
+            Call ComFocus(Me, txt_CodProduto, "Código do Material no Fornecedor.", 0)
+        End If
     End Sub
 
     ''' <summary>
@@ -1034,8 +1038,13 @@ Public Class frm_Materiais_Fornecedor
     End Sub
 
     Private Sub txt_CodProduto_LostFocus(sender As Object, e As EventArgs) Handles txt_CodProduto.LostFocus, txtNomeProdutoFornecedor.LostFocus
-        txt_CodProduto.BackColor = Color.White
-        Call Cor_Borda(Me, txt_CodProduto, SystemColors.ButtonFace)
+        If sender Is txtNomeProdutoFornecedor Then
+            txtNomeProdutoFornecedor.BackColor = Color.White
+            Call Cor_Borda(Me, txtNomeProdutoFornecedor, SystemColors.ButtonFace)
+        Else
+            txt_CodProduto.BackColor = Color.White
+            Call Cor_Borda(Me, txt_CodProduto, SystemColors.ButtonFace)
+        End If
     End Sub
 
     Private Sub txt_CodProduto_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_CodProduto.Validating
