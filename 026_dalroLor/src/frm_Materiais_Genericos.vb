@@ -417,7 +417,7 @@ Public Class frm_Materiais_Genericos
         Catch ex As Exception
             ' Drops a pending AddNew or field edits so the shared recordset is not left in the
             ' middle of an update after an error.
-            frm_Materiais_Genericos_Itens.CancelUpdate()
+            If frm_Materiais_Genericos_Itens.State = 1 Then frm_Materiais_Genericos_Itens.CancelUpdate()
 
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
@@ -639,7 +639,7 @@ Public Class frm_Materiais_Genericos
                 .ActiveConnection = CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
 
-                SQL = "SELECT * FROM DBO.TBL_MATERIAIS_GENERICO WHERE (CD_MATERIAL = " & CLng(ed_Material.Text) & ")"
+                SQL = "SELECT * FROM DBO.TBL_MATERIAIS_GENERICO WHERE (CD_MATERIAL = " & CLng(ed_Material.Text) & ") ORDER BY CD_ITEM"
 
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TR_Dados, SQL)
 
@@ -710,7 +710,7 @@ Public Class frm_Materiais_Genericos
 
                 SQL = String.Empty
 
-                If .RecordCount <= 0 Then
+                If .RecordCount <= 0 AndAlso Not X_Excluir Then
                     My.Forms.frm_Principal.st_Status.Text = "Aguarde... Vinculando Similar."
                     Application.DoEvents()
 
