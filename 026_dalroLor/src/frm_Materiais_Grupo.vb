@@ -167,12 +167,12 @@ Public Class frm_Materiais_Grupo
     End Sub
     Private Sub Relatorio()
         Try
-            ' With no numeric code, the record is saved first. If the save failed validation, the
-            ' code is still not numeric and no report is opened.
+            ' With no numeric code, the record is saved first. If the save did not complete, Salvar
+            ' stays enabled or the code is still not numeric, and no report is opened.
             If IsNumeric(txt_Codigo.Text) = False Then
                 Call Gravar(0)
 
-                If IsNumeric(txt_Codigo.Text) = False Then Exit Sub
+                If IsNumeric(txt_Codigo.Text) = False OrElse btn_Salvar.Enabled = True Then Exit Sub
             ElseIf TbPermissoes.Fields("X_ALTERAR").Value = True Then
                 If btn_Editar.Enabled = False Then
                     If Msgbox("Salvar Registro?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, My.Application.Info.Title) = MsgBoxResult.Yes Then
@@ -356,7 +356,7 @@ Public Class frm_Materiais_Grupo
         Catch Err As Exception
             ' Discards a pending AddNew or edit so the next save does not start with the recordset
             ' still in edit mode.
-            TbGrupo.CancelUpdate()
+            If TbGrupo.State = 1 Then TbGrupo.CancelUpdate()
 
             Call Trata_Erros(Err.Message + vbNewLine + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
         End Try
