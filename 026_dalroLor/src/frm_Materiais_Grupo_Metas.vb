@@ -635,6 +635,7 @@ Public Class frm_Materiais_Grupo_Metas
     ''' Each cell editor passes its keystrokes through Grid_Numeros_Decimal.
     ''' </summary>
     Private Sub dgv_Detalhamento_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgv_Detalhamento.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros_Decimal
         AddHandler e.Control.KeyPress, AddressOf Grid_Numeros_Decimal
     End Sub
 
@@ -642,8 +643,12 @@ Public Class frm_Materiais_Grupo_Metas
         Try
 
             ' Rows can be removed only while adding or editing, that is, while the edit button is
-            ' disabled.
+            ' disabled, and only by a user with the delete right.
             If btn_Editar.Enabled = True Then
+                Exit Sub
+            End If
+
+            If TbPermissoes.Fields("X_EXCLUIR").Value = False Then
                 Exit Sub
             End If
 
