@@ -430,12 +430,9 @@ Public Class frm_Materiais_ICMS_Empresa_Filial
 
                 Call Loading_Inicia()
 
-                ' The row is deleted by material, company and branch rather than by CD_ID, so it
-                ' relies on that triple being unique. The check in Gravar keeps it unique for new
-                ' entries.
-                Call Deleta_Dados("TBL_MATERIAIS_ICMS_EMPRESA_FILIAL", "(CD_MATERIAL = " & CLng(ed_Entidade.Text) & ") AND " & _
-                                  "(CD_EMPRESA = " & CLng(txt_Empresa.Text) & ") AND " & _
-                                  "(CD_FILIAL = " & CLng(txt_Filial.Text) & ")")
+                ' The row is deleted by CD_ID, the key of the loaded entry, so edits to the
+                ' company or branch fields do not change which row is removed.
+                Call Deleta_Dados("TBL_MATERIAIS_ICMS_EMPRESA_FILIAL", "(CD_ID = " & CLng(lbl_ID.Text) & ")")
 
                 Linha_Atual = (Linha_Atual - 1)
             Else
@@ -491,6 +488,7 @@ Public Class frm_Materiais_ICMS_Empresa_Filial
                                                                                   MsgBoxStyle.YesNo + MsgBoxStyle.Question,
                                                                                   My.Application.Info.Title) = MsgBoxResult.Yes Then
                         Call Gravar(0)
+                        If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) = True Then Exit Sub
                     End If
                 End If
             End If
@@ -642,7 +640,7 @@ Public Class frm_Materiais_ICMS_Empresa_Filial
         Catch Ex As Exception
 
             'Cancelo o Update
-            TbEntidades_Dependentes.CancelUpdate()
+            If TbEntidades_Dependentes.State = 1 AndAlso Not TbEntidades_Dependentes.BOF AndAlso Not TbEntidades_Dependentes.EOF Then TbEntidades_Dependentes.CancelUpdate()
 
             Call Trata_Erros(Ex.Message & vbCrLf & _
                              "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
@@ -893,7 +891,7 @@ Public Class frm_Materiais_ICMS_Empresa_Filial
                         ' baseline is taken. Later passes, such as the reload after a save,
                         ' compare against it and write the differences.
                         If Vetor_Dados_Anterior.Length > 1 Then
-                            Call Grava_Vetor_Dados_Tela(Me, "TBL_MATERIAIS_CARTEIRA_AUTORIZADAS", lbl_ID.Text, Vetor_Dados_Atual, Vetor_Dados_Anterior)
+                            Call Grava_Vetor_Dados_Tela(Me, "TBL_MATERIAIS_ICMS_EMPRESA_FILIAL", lbl_ID.Text, Vetor_Dados_Atual, Vetor_Dados_Anterior)
                         End If
 
                         'Atualiza Vetor Dados Depois
