@@ -456,7 +456,7 @@ Public Class frm_Materiais_Informacoes_Tecnicas
         Catch Ex As Exception
             ' Discards the pending AddNew or field changes so the open recordset does not keep a
             ' half-filled row after a failed save.
-            TbInformacoes.CancelUpdate()
+            If TbInformacoes.State = 1 Then TbInformacoes.CancelUpdate()
             Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name,
                              Me.Name, Nothing)
         End Try
@@ -531,6 +531,7 @@ Public Class frm_Materiais_Informacoes_Tecnicas
             ' Runs after every field has been filled, so the snapshot taken inside reflects the
             ' stored record.
             Call Controla_Botoes(4)
+            Call Loading_Fim(False)
 
             frm_Principal.st_Status.Text = "Pronto."
 
