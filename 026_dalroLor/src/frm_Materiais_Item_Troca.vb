@@ -303,11 +303,10 @@ Public Class frm_Materiais_Item_Troca
                 !CD_MATERIAL_TROCA = txt_Produto.Text
                 !CD_MATERIAL = ed_Produto.Text
                 !DT_ATUALIZACAO = Busca_DataHora_Servidor(4)
-                !VL_UNITARIO_TROCA = Replace(CDbl(txt_VlUnitario_Troca.Text), ",", ".")
-                !VL_ADICIONAL_TROCA = Replace(CDbl(txt_VlAdicionalTroca.Text), ",", ".")
-                ' The two values above are parsed by CDbl in the current culture, then turned back
-                ' into text with the decimal comma replaced by a dot. For example "1.234,56"
-                ' becomes 1234.56, then "1234,56", then "1234.56". Text that is empty or not a
+                !VL_UNITARIO_TROCA = CDbl(txt_VlUnitario_Troca.Text)
+                !VL_ADICIONAL_TROCA = CDbl(txt_VlAdicionalTroca.Text)
+                ' The two values above are parsed by CDbl in the current culture and stored as
+                ' numbers. For example "1.234,56" becomes 1234.56. Text that is empty or not a
                 ' number makes CDbl throw, and the Catch below handles it.
                 .Update()
             End With
@@ -326,7 +325,7 @@ Public Class frm_Materiais_Item_Troca
         Catch ex As Exception
             ' Drops the pending AddNew or field edits, so the shared recordset is not left in edit
             ' mode for the next Gravar or Localizar.
-            TbMateriais_Troca.CancelUpdate()
+            If TbMateriais_Troca.State = 1 Then TbMateriais_Troca.CancelUpdate()
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -467,7 +466,7 @@ Public Class frm_Materiais_Item_Troca
                 .CursorLocation = CursorLocationEnum.adUseClient
             End With
             Dim SQL As String
-            SQL = "SELECT * FROM DBO.TBL_MATERIAIS_ITEM_TROCA WHERE (CD_MATERIAL = " & Val(ed_Produto.Text) & ")"
+            SQL = "SELECT * FROM DBO.TBL_MATERIAIS_ITEM_TROCA WHERE (CD_MATERIAL = " & Val(ed_Produto.Text) & ") ORDER BY CD_ITEM"
             Call Abrir_RecordSet(Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, 0, TbMateriais, SQL)
             SQL = String.Empty
             If TbMateriais.RecordCount > 0 Then
@@ -577,14 +576,14 @@ Public Class frm_Materiais_Item_Troca
         End Try
     End Sub
     ''' <summary>
-    ''' When another registration screen opened this form with a record code, only that record is
-    ''' loaded and the header and grid setup is skipped.
+    ''' When another registration screen opened this form with a record code, the grid columns are
+    ''' set up and only that record is loaded; the parent product and maximising are skipped.
     ''' </summary>
     Private Sub frm_Materiais_Item_Troca_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         Try
             Select Case frm_Nome
                 Case "CHAMOU_CADASTRO"
-                    If Codigo_Pesquisado > 0 Then Call Localizar() : Exit Sub
+                    If Codigo_Pesquisado > 0 Then Call Alinha_Header() : Call Localizar() : Exit Sub
             End Select
             ' AutoGenerateColumns is turned off before the first binding, so the grid shows only
             ' the designer columns, matched by DataPropertyName.
