@@ -420,7 +420,7 @@ Public Class frm_Materiais_Localizacao_Filial
         Catch ex As Exception
             ' Discards a pending AddNew or edit so the recordset is not left mid-update after a
             ' failure.
-            TbLaudoItens.CancelUpdate()
+            If TbLaudoItens.State = 1 AndAlso Not TbLaudoItens.BOF AndAlso Not TbLaudoItens.EOF Then TbLaudoItens.CancelUpdate()
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
 
         End Try
@@ -558,6 +558,9 @@ Public Class frm_Materiais_Localizacao_Filial
                 If Not btn_Editar.Enabled Then
                     If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then
                         Call Gravar(0)
+                        If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) Then
+                            Exit Sub
+                        End If
                     End If
                 End If
             End If
@@ -671,7 +674,7 @@ Public Class frm_Materiais_Localizacao_Filial
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
 
-                strSQL = "SELECT * FROM DBO.SEL_MATERIAIS_LOCALIZACAO_ESTOQUE_FILIAL WHERE (CD_MATERIAL = " & Val(Me.ed_Material.Text) & ")"
+                strSQL = "SELECT * FROM DBO.SEL_MATERIAIS_LOCALIZACAO_ESTOQUE_FILIAL WHERE (CD_MATERIAL = " & Val(Me.ed_Material.Text) & ") ORDER BY CD_ITEM"
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, oLaudos, strSQL)
                 strSQL = ""
                 If .RecordCount > 0 Then
@@ -801,6 +804,7 @@ Public Class frm_Materiais_Localizacao_Filial
             Dim s As String = Variaveis.frm_Nome
 
             If s = "CHAMOU_CADASTRO" AndAlso Codigo_Pesquisado > 0 Then
+                Call Alinha_Header()
                 Call Localizar()
                 Exit Sub
             End If
@@ -1046,12 +1050,12 @@ Public Class frm_Materiais_Localizacao_Filial
     End Sub
 
     ''' <summary>
-    ''' Skips the check when the text equals txt_DescCampo. An empty shelf field is flagged as
+    ''' Skips the check when non-empty text equals txt_DescCampo. An empty shelf field is flagged as
     ''' required.
     ''' </summary>
     Private Sub txt_Estante_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Estante.Validating
         Try
-            If txt_Estante.Text = txt_DescCampo Then
+            If txt_Estante.Text <> "" AndAlso txt_Estante.Text = txt_DescCampo Then
                 Exit Sub
             End If
 
