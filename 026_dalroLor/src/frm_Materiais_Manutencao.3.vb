@@ -9,6 +9,7 @@ Partial Public Class frm_Materiais_Manutencao
     Inherits System.Windows.Forms.Form
 
     Private Sub Update_Material()
+        Dim xRecordSet As New ADODB.Recordset
         Try
             frm_Principal.st_Status.Text = "Aguarde... Carregando Produtos à Atualizar."
             System.Windows.Forms.Application.DoEvents()
@@ -21,8 +22,6 @@ Partial Public Class frm_Materiais_Manutencao
             Dim X_Motivo As String = String.Empty
 
             X_Motivo_Todos = False
-
-            Dim xRecordSet As New ADODB.Recordset
 
             With xRecordSet
                 .ActiveConnection = CnBanco
@@ -1091,6 +1090,8 @@ Partial Public Class frm_Materiais_Manutencao
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine &
                              "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            If xRecordSet IsNot Nothing AndAlso xRecordSet.State <> 0 Then xRecordSet.Close()
         End Try
     End Sub
 
