@@ -48,6 +48,8 @@ Partial Public Class frm_Materiais_Manutencao
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Name, 0, Rst_Classificacao, StrSQL)
                     StrSQL = ""
 
+                    Try
+
                     If .RecordCount = 0 Then
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Classificacao, "Nenhuma Marca com este Código.", ErrorIconAlignment.MiddleLeft)
                         ' Cancelling keeps focus in the field until the code exists or the text is
@@ -58,7 +60,9 @@ Partial Public Class frm_Materiais_Manutencao
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Classificacao, "", ErrorIconAlignment.MiddleLeft)
                     End If
 
-                    .Close()
+                    Finally
+                        .Close()
+                    End Try
                 End With
 
                 Rst_Classificacao = Nothing
@@ -340,8 +344,8 @@ Partial Public Class frm_Materiais_Manutencao
             ' Iterates over the grid rows. Table rows not loaded in the grid keep their stored
             ' DS_CODBARRA.
             For i As Integer = 0 To dgv_Pesquisa.RowCount - 1
-                ' A failing row is skipped and the loop continues with the next one. No message is
-                ' shown for it.
+                ' A failing row is skipped and the loop continues with the next one. Its error is
+                ' reported.
                 Try
                     ' The CD_CODBARRA cell value is passed through EAN13, and the result is
                     ' written to DS_CODBARRA for the same material.
@@ -349,6 +353,7 @@ Partial Public Class frm_Materiais_Manutencao
                     Cmd_CodBarra.Parameters(1).Value = Convert.ToString(dgv_Pesquisa.Rows(i).Cells("CD_MATERIAL").Value)
                     Cmd_CodBarra.Execute()
                 Catch ex As Exception
+                    Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Name, Nothing)
                 End Try
             Next
 
