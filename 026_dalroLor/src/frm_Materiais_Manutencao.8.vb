@@ -61,6 +61,7 @@ Partial Public Class frm_Materiais_Manutencao
     End Sub
 
     Private Sub Importar_Produtos(ByVal Ds_Arquivo As String)
+        Dim [Reader] As IO.StreamReader = Nothing
         Try
             If Not System.IO.File.Exists(Ds_Arquivo) Then
                 MsgBox("Arquivo de Importação dos Materiais não Localizado!", vbExclamation, My.Application.Info.Title)
@@ -73,7 +74,7 @@ Partial Public Class frm_Materiais_Manutencao
 
             Dim Ds_Mensagem_Arquivo As String = ""
 
-            Dim [Reader] As IO.StreamReader = IO.File.OpenText(Ds_Arquivo)
+            [Reader] = IO.File.OpenText(Ds_Arquivo)
             Dim str As String
 
             str = [Reader].ReadLine()
@@ -109,7 +110,7 @@ Partial Public Class frm_Materiais_Manutencao
                     Ds_Mensagem_Arquivo = "CD_MATERIAL > 0 AND X_SERVICO = 0"
 
                     If Trim(txt_CodProduto_Final.Text) <> "" Then
-                        Ds_Mensagem_Arquivo = Ds_Mensagem_Arquivo & " AND (CD_MATERIAL BETWEEN " & CLng(txt_CodProduto_Inicial.Text) & " AND " & CLng(txt_CodProduto_Final.Text) & ")"
+                        Ds_Mensagem_Arquivo = Ds_Mensagem_Arquivo & " AND (CD_MATERIAL BETWEEN " & CLng(If(Trim(txt_CodProduto_Inicial.Text) = "", "0", txt_CodProduto_Inicial.Text)) & " AND " & CLng(txt_CodProduto_Final.Text) & ")"
                     End If
 
                     If IsNumeric(txt_Produto.Text) = True Then
@@ -204,6 +205,7 @@ Partial Public Class frm_Materiais_Manutencao
             CnBanco.Execute("UPDATE DBO.TMP_MATERIAIS_MANUTENCAO SET CD_CODBARRA = '' WHERE CD_CODBARRA IS NULL")
 
             [Reader].Close()
+            [Reader] = Nothing
 
             Loading_Fim()
 
@@ -211,11 +213,13 @@ Partial Public Class frm_Materiais_Manutencao
 
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
+            If [Reader] IsNot Nothing Then [Reader].Close()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name)
         End Try
     End Sub
 
     Private Sub btn_AtualizarParaOPreco_Click(sender As Object, e As EventArgs) Handles btn_AtualizarParaOPreco.Click
+        Dim Tb_Materiais As ADODB.Recordset = Nothing
         Try
 
             Atualiza_Tabela_Temporaria(True)
@@ -243,7 +247,7 @@ Partial Public Class frm_Materiais_Manutencao
 
             Loading_Inicia()
 
-            Dim Tb_Materiais As New ADODB.Recordset
+            Tb_Materiais = New ADODB.Recordset
             Dim RsConsulta As String
 
             With Tb_Materiais
@@ -286,6 +290,7 @@ Partial Public Class frm_Materiais_Manutencao
             Loading_Fim()
 
         Catch ex As Exception
+            If Tb_Materiais IsNot Nothing AndAlso Tb_Materiais.State <> 0 Then Tb_Materiais.Close()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name)
         End Try
     End Sub
