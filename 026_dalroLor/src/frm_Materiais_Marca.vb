@@ -422,7 +422,13 @@ Public Class frm_Materiais_Marca
 
             ' When the code already exists, no AddNew happens and the assignments below go to the
             ' current row of TbMarca, so that recordset must already hold this brand as loaded by
-            ' Localizar.
+            ' Localizar. A code already taken by a brand other than the one in TbMarca is replaced
+            ' by the next free code first.
+            Dim Marca_Carregada As Boolean = False
+            If Not (TbMarca.BOF Or TbMarca.EOF) Then Marca_Carregada = (CStr(TbMarca.Fields("CD_MARCA").Value) = txt_Codigo.Text)
+            If Marca_Carregada = False AndAlso Verifica_Existe(txt_Codigo.Text, "TBL_MATERIAIS_MARCA", "CD_MARCA", 0) = True Then
+                txt_Codigo.Text = Busca_MaxItem("CD_MARCA", "TBL_MATERIAIS_MARCA", "")
+            End If
             If Verifica_Existe(txt_Codigo.Text, "TBL_MATERIAIS_MARCA", "CD_MARCA", 0) = False Then
                 TbMarca.AddNew()
                 TbMarca.Fields("CD_USUARIO").Value = Codigo_Usuario
@@ -1181,9 +1187,10 @@ Public Class frm_Materiais_Marca
         parametros.sqlPesquisa = "SELECT CD_MARCA,DS_MARCA FROM TBL_MATERIAIS_MARCA"
         parametros.habilitaMultSelecao = True
 
-        Dim form = New frmPesquisaPadraoPraticagem(parametros, 0)
-        form.ShowDialog()
+        Using form = New frmPesquisaPadraoPraticagem(parametros, 0)
+            form.ShowDialog()
 
-        Return form.codigoSelecionados
+            Return form.codigoSelecionados
+        End Using
     End Function
 End Class
