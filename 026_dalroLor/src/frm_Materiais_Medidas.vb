@@ -343,7 +343,7 @@ Public Class frm_Materiais_Medidas
         Catch ex As Exception
             ' Discards the pending edit buffer, so a failed save does not leave the recordset in
             ' edit mode.
-            TbMedida.CancelUpdate()
+            If TbMedida.State = 1 AndAlso Not TbMedida.BOF AndAlso Not TbMedida.EOF Then TbMedida.CancelUpdate()
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod.Name, Name)
         End Try
     End Sub
@@ -403,6 +403,7 @@ Public Class frm_Materiais_Medidas
             End If
 
             Controla_Botoes(4)
+            Loading_Fim(False)
 
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
@@ -428,6 +429,9 @@ Public Class frm_Materiais_Medidas
                 If btn_Editar.Enabled = False Then
                     If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then
                         Gravar(0)
+                        If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) Then
+                            Exit Sub
+                        End If
                     End If
                 End If
             End If
