@@ -206,7 +206,7 @@ Public Class frm_Materiais_Metas
             st_Status.Text = "Pronto."
 
         Catch Exception As Exception
-            TbMateriais_FornecedorItens.CancelUpdate()
+            If TbMateriais_FornecedorItens.State = 1 Then TbMateriais_FornecedorItens.CancelUpdate()
             Call Trata_Erros(Exception.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name)
         End Try
     End Sub
@@ -509,6 +509,7 @@ Public Class frm_Materiais_Metas
     End Sub
 
     Private Sub dgv_Detalhamento_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Detalhamento.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros_Decimal
         AddHandler e.Control.KeyPress, AddressOf Grid_Numeros_Decimal
     End Sub
 
@@ -516,6 +517,7 @@ Public Class frm_Materiais_Metas
     Private Sub dgv_Detalhamento_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgv_Detalhamento.CellContentClick
         Try
             If btn_Editar.Enabled = True Then Exit Sub
+            If TbPermissoes.Fields("X_EXCLUIR").Value = False Then Exit Sub
             If dgv_Detalhamento.RowCount <= 0 Then Exit Sub
 
             frm_Principal.st_Status.Text = "Aguarde... Excluíndo Dados."
