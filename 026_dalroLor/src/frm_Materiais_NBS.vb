@@ -261,6 +261,7 @@ Public Class frm_Materiais_NBS
                 ' checks.
                 If Not btn_Editar.Enabled AndAlso IsMensagemConfirmada("Salvar Registro?") Then
                     Gravar()
+                    If AnyErrosProvider() Then Exit Sub
                 End If
             End If
 
@@ -332,10 +333,12 @@ Public Class frm_Materiais_NBS
 
             MensagemStatus("Aguarde... Gravando dados.")
 
-            ' All four audit fields are stamped on every save, whether the record is new or
-            ' edited. Each call commits the pending edit and refreshes the bound controls.
-            AtualizarCampo(Sub(dto) dto.CodigoUsuarioCadastro = CInt(Variaveis.Codigo_Usuario))
-            AtualizarCampo(Sub(dto) dto.DataCadastro = Busca_DataHora_Servidor(4))
+            ' The creation fields are stamped only on a new record; the update fields on every
+            ' save. Each call commits the pending edit and refreshes the bound controls.
+            If Not IsNumeric(ObterDadosFormulario().Codigo) Then
+                AtualizarCampo(Sub(dto) dto.CodigoUsuarioCadastro = CInt(Variaveis.Codigo_Usuario))
+                AtualizarCampo(Sub(dto) dto.DataCadastro = Busca_DataHora_Servidor(4))
+            End If
             AtualizarCampo(Sub(dto) dto.CodigoUsuarioAtualizou = CInt(Variaveis.Codigo_Usuario))
             AtualizarCampo(Sub(dto) dto.DataAtualizacao = Busca_DataHora_Servidor(4))
 
@@ -607,6 +610,8 @@ Public Class frm_Materiais_NBS
             CarregarDadosFormulario()
         Catch ex As Exception
             TratarException(ex, MethodBase.GetCurrentMethod().Name)
+        Finally
+            Call Loading_Fim(False)
         End Try
     End Sub
 
@@ -768,9 +773,9 @@ Public Class frm_Materiais_NBS
     End Function
 
     Private Function IsCadastroEmAndamento() As Boolean
-        ' A record counts as in progress only if the user may alter records, the fields are
-        ' editable, and the NBS number or description is filled.
-        Return IsPermissaoAlterar() AndAlso txt_Nbs.Enabled AndAlso AnyCampoPreenchido()
+        ' A record counts as in progress only if the user may alter or include records, the fields
+        ' are editable, and the NBS number or description is filled.
+        Return (IsPermissaoAlterar() OrElse IsPermissaoIncluir()) AndAlso txt_Nbs.Enabled AndAlso AnyCampoPreenchido()
     End Function
 
     Private Function AnyCampoPreenchido() As Boolean
