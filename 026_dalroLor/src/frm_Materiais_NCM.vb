@@ -416,7 +416,9 @@ Public Class frm_Materiais_NCM
 
             ' Discards the pending AddNew or the edited field values, so the recordset is not left
             ' mid-edit for the next save.
-            TbMedida.CancelUpdate()
+            If TbMedida.State = ADODB.ObjectStateEnum.adStateOpen AndAlso Not TbMedida.BOF AndAlso Not TbMedida.EOF Then
+                TbMedida.CancelUpdate()
+            End If
 
             Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
@@ -493,6 +495,7 @@ Public Class frm_Materiais_NCM
             ' Besides resetting the buttons, this takes the history snapshot of the record just
             ' loaded.
             Controla_Botoes(4)
+            Loading_Fim(False)
 
             frm_Principal.st_Status.Text = "Pronto."
 
@@ -516,6 +519,7 @@ Public Class frm_Materiais_NCM
                 If btn_Editar.Enabled = False Then
                     If MsgBox("Salvar Registro?", vbQuestion + vbYesNo, My.Application.Info.Title) = vbYes Then
                         Gravar(0)
+                        If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) = True Then Exit Sub
                     End If
                 End If
             End If
