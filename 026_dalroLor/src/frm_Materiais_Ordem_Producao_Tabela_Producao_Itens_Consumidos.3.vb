@@ -517,7 +517,7 @@ Partial Public Class frm_Materiais_Ordem_Producao_Tabela_Producao_Itens_Consumid
             With TbOrdemProducao_Consumo
                 ' Drops any pending AddNew or field changes, so the next save does not reuse a
                 ' half-filled row.
-                .CancelUpdate()
+                If .State <> 0 Then .CancelUpdate()
             End With
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
