@@ -393,7 +393,7 @@ Partial Public Class frm_Materiais_Ordem_Producao_Tabela_Producao_Itens_Consumid
                 End If
 
                 'Verificando se usa controle de Almoxarifado a nível de Itens.
-                If IsNumeric(.Fields("CD_ALMOXARIFADO_PADRAO").Value) = True Then
+                If .RecordCount > 0 AndAlso IsNumeric(.Fields("CD_ALMOXARIFADO_PADRAO").Value) = True Then
                     Cod_Almoxarifado_Padrao = .Fields("CD_ALMOXARIFADO_PADRAO").Value
                     Ds_Almoxarifado_Padrao = .Fields("DS_ALMOXARIFADO_PADRAO").Value
                 End If
