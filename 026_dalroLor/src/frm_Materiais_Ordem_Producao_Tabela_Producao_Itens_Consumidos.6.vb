@@ -62,6 +62,8 @@ Partial Public Class frm_Materiais_Ordem_Producao_Tabela_Producao_Itens_Consumid
     End Sub
 
     Private Sub btn_Ficha_Tecnica_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Ficha_Tecnica.Click
+        Dim RsBuscaOrdemProducaoItemProduzir As New ADODB.Recordset
+        Dim RsBuscaFT As ADODB.Recordset = Nothing
         Try
             'DECLARA AS VARIÁVEIS
             Dim Cd_Material As String = ""
@@ -73,7 +75,6 @@ Partial Public Class frm_Materiais_Ordem_Producao_Tabela_Producao_Itens_Consumid
             st_Status.Text = "Aguarde... Pesquisando Produto a Produzir."
             Application.DoEvents()
 
-            Dim RsBuscaOrdemProducaoItemProduzir As New ADODB.Recordset
             Dim Sql As String
 
             With RsBuscaOrdemProducaoItemProduzir
@@ -101,7 +102,7 @@ Partial Public Class frm_Materiais_Ordem_Producao_Tabela_Producao_Itens_Consumid
                             st_Status.Text = "Aguarde... Pesquisando Ficha Técnica."
                             Application.DoEvents()
 
-                            Dim RsBuscaFT As New ADODB.Recordset
+                            RsBuscaFT = New ADODB.Recordset
                             Dim Count As Integer
 
                             With RsBuscaFT
@@ -189,6 +190,9 @@ Partial Public Class frm_Materiais_Ordem_Producao_Tabela_Producao_Itens_Consumid
 
         Catch Ex As Exception
             Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
+        Finally
+            If RsBuscaFT IsNot Nothing AndAlso RsBuscaFT.State = 1 Then RsBuscaFT.Close()
+            If RsBuscaOrdemProducaoItemProduzir IsNot Nothing AndAlso RsBuscaOrdemProducaoItemProduzir.State = 1 Then RsBuscaOrdemProducaoItemProduzir.Close()
         End Try
     End Sub
 
