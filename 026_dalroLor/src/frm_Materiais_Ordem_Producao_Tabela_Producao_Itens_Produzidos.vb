@@ -313,7 +313,7 @@ Public Class frm_Materiais_Ordem_Producao_Tabela_Producao_Itens_Produzidos
             '*************************************************
             'VALIDAÇÃO DOS CAMPOS OBRIGATÓRIOS
             '*************************************************
-            If CDbl(txt_NrQuantidade.Text) <= 0 Then Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_NrQuantidade, "A Quantidade deve ser Maior que Zero.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
+            If CDbl(txt_NrQuantidade.Text) <= 0 Then Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_NrQuantidade, "A Quantidade deve ser Maior que Zero.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft) Else Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_NrQuantidade, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
             If Not IsNumeric(txt_Produto.Text) Then Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Produto, "Código do Produto é Obrigatório.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
 
             '*************************************************
@@ -391,7 +391,7 @@ Public Class frm_Materiais_Ordem_Producao_Tabela_Producao_Itens_Produzidos
             SendKeys.Send("{" + Busca_Descricao_Tecla(Cd_Novo) + "}")
             st_Status.Text = "Pronto."
         Catch Ex As Exception
-            TbTabela_Consumo_Itens.CancelUpdate()
+            If TbTabela_Consumo_Itens.State = ADODB.ObjectStateEnum.adStateOpen Then TbTabela_Consumo_Itens.CancelUpdate()
             Call Procedures.Trata_Erros(Ex.Message + ControlChars.CrLf + "Natureza do Evento: " & Reflection.MethodInfo.GetCurrentMethod.Name, Name, Nothing)
 
         End Try
@@ -889,6 +889,10 @@ Public Class frm_Materiais_Ordem_Producao_Tabela_Producao_Itens_Produzidos
                             Exit Sub
                         Case vbYes
                             Call Gravar(0)
+                            If btn_Salvar.Enabled = True Then
+                                e.Cancel = True
+                                Exit Sub
+                            End If
                         Case vbNo
                             'Usuário não quer salvar.
                             frm_Principal.ErrorProvider.Clear() 'Apaga erros
