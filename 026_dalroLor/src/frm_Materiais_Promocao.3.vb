@@ -93,9 +93,10 @@ Partial Public Class frm_Materiais_Promocao
                         Ls_Sql = String.Empty
                     End If
 
-                    ' AddNew only runs for a new promotion. When lbl_ID holds an ID, the fields
-                    ' are written onto the row Localizar left current in the recordset.
-                    If Not IsNumeric(lbl_ID.Text) Then
+                    ' AddNew runs for a new promotion and for every pass after the first. When
+                    ' lbl_ID holds an ID, the first pass is written onto the row Localizar left
+                    ' current in the recordset.
+                    If Not IsNumeric(lbl_ID.Text) OrElse i > 0 Then
                         .AddNew()
                         .Fields("CD_USUARIO").Value = Codigo_Usuario
                     End If
@@ -151,6 +152,8 @@ Partial Public Class frm_Materiais_Promocao
 
                     If IsNumeric(txt_Marca.Text) Then
                         .Fields("CD_MARCA").Value = txt_Marca.Text
+                    Else
+                        .Fields("CD_MARCA").Value = DBNull.Value
                     End If
 
 
@@ -186,7 +189,9 @@ Partial Public Class frm_Materiais_Promocao
         Catch ex As Exception
             ' Drops the pending AddNew or edit so the recordset is not left mid-update after an
             ' error.
-            TbMateriais_Promocao_Itens.CancelUpdate()
+            If TbMateriais_Promocao_Itens.State = 1 Then
+                TbMateriais_Promocao_Itens.CancelUpdate()
+            End If
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -264,7 +269,6 @@ Partial Public Class frm_Materiais_Promocao
                 If Not IsDBNull(.Fields("CD_MARCA").Value) Then txt_Marca.Text = CStr(.Fields("CD_MARCA").Value)
                 If Not IsDBNull(.Fields("DS_MARCA").Value) Then lbl_UsuarioAt.Text = CStr(.Fields("DS_MARCA").Value)
 
-                lbl_Produto.Text = CStr(lbl_Produto.Text & "   VALOR VENDA: " & .Fields("VL_VENDA").Value)
                 If IsNumeric(txt_Produto.Text) Then
                     ' Average cost is looked up with Codigo_Filial, not with the branch typed on
                     ' the form.
