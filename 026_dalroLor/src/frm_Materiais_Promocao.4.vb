@@ -105,9 +105,9 @@ Partial Public Class frm_Materiais_Promocao
             '
             If btn_Mostrar_Todos.Checked = True Then
             Else
-                by_Pesquisa.Append(If(IsDate(txt_DtInicio.Text), String.Format(" AND (DT_INICIO >= CONVERT(DATETIME, '{0}', 102))",
+                by_Pesquisa.Append(If(IsDate(X_Gerenciais_Periodo_Inicio), String.Format(" AND (DT_INICIO >= CONVERT(DATETIME, '{0}', 102))",
                                                                                Format(CDate(X_Gerenciais_Periodo_Inicio), "yyyy-MM-dd")), ""))
-                by_Pesquisa.Append(If(IsDate(txt_DtFim.Text), String.Format(" AND (DT_FIM <= CONVERT(DATETIME, '{0}', 102))",
+                by_Pesquisa.Append(If(IsDate(X_Gerenciais_Periodo_Fim), String.Format(" AND (DT_FIM <= CONVERT(DATETIME, '{0}', 102))",
                                                                                Format(CDate(X_Gerenciais_Periodo_Fim), "yyyy-MM-dd")), ""))
                 ' CD_EMPRESA
                 by_Pesquisa.Append(If(IsNumeric(txt_Filial.Text), String.Format(" AND (CD_EMPRESA = {0}) AND (CD_FILIAL = {1})",
@@ -141,7 +141,7 @@ Partial Public Class frm_Materiais_Promocao
                     If dgv_Detalhamento.RowCount = 1 Then
                         dgv_Detalhamento.Rows(0).Selected = True
                     Else
-                        If dgv_Detalhamento.RowCount >= Linha_Atual Then
+                        If dgv_Detalhamento.RowCount > Linha_Atual Then
                             dgv_Detalhamento.Rows(0).Selected = False
                             dgv_Detalhamento.Rows(Linha_Atual).Selected = True
                         Else
