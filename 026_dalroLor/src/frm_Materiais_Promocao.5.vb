@@ -125,7 +125,9 @@ Partial Public Class frm_Materiais_Promocao
                     e.Cancel = True
                     Exit Sub
                 Else
-                    If CDate(txt_DtFim.Text) < CDate(txt_DtInicio.Text) Then
+                    If Not IsDate(txt_DtInicio.Text) Then
+                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_DtInicio, "A Data de Inínio a Promoção é Obrigatório.", ErrorIconAlignment.MiddleLeft)
+                    ElseIf CDate(txt_DtFim.Text) < CDate(txt_DtInicio.Text) Then
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_DtFim, "A Data Final deve ser Maior que a Data Inicial da Promoção.", ErrorIconAlignment.MiddleLeft)
                     Else
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_DtInicio, "", ErrorIconAlignment.MiddleLeft)
@@ -307,22 +309,27 @@ Partial Public Class frm_Materiais_Promocao
                         WhSql = String.Empty
                     End If
 
+                    Try
                     If .RecordCount = 0 Then
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_Produto, "Nenhum Produto com este Código.", ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
                     Else
-                        lbl_Produto.Text = !DS_MATERIAL.Value
+                        Dim Ds_Produto As String = CStr(!DS_MATERIAL.Value)
+                        Dim Vl_Venda_Produto As Double = CDbl(!VL_VENDA.Value)
+                        Dim Pr_Desconto_Produto As Double = CDbl(txt_PrDesconto.Text)
+
+                        lbl_Produto.Text = Ds_Produto
                         txt_Produto.Text = !CD_MATERIAL.Value
 
-                        lbl_VlVenda.Text = Format(CDbl(!VL_VENDA.Value), "Standard")
+                        lbl_VlVenda.Text = Format(Vl_Venda_Produto, "Standard")
 
                         lbl_Produto.Text = lbl_Produto.Text & "   VALOR VENDA: " & !VL_VENDA.Value
 
                         '---> Mostra o custo médio
                         lbl_Produto.Text += "   CUSTO MÉDIO: " + Format(CDbl(Busca_CustoMedio(txt_Produto.Text, Codigo_Filial)), "Standard")
 
-                        If CDbl(txt_PrDesconto.Text) > 0 Then
-                            txt_VlPromocao.Text = !VL_VENDA.Value - (!VL_VENDA.Value * (CDbl(txt_PrDesconto.Text) / 100))
+                        If Pr_Desconto_Produto > 0 Then
+                            txt_VlPromocao.Text = Vl_Venda_Produto - (Vl_Venda_Produto * (Pr_Desconto_Produto / 100))
                         Else
                             txt_VlPromocao.Text = !VL_VENDA.Value
                         End If
@@ -331,6 +338,9 @@ Partial Public Class frm_Materiais_Promocao
                     End If
 
                     .Close()
+                    Finally
+                        If .State = ObjectStateEnum.adStateOpen Then .Close()
+                    End Try
                 End With
 
                 RsDados = Nothing
