@@ -195,6 +195,8 @@ Partial Public Class frm_Materiais_Promocao
 
     Private Sub Importar_Produtos(ByVal Ds_Arquivo As String)
 
+        Dim Arq_Import As IO.StreamReader = Nothing
+
         Try
             If Not IO.File.Exists(Ds_Arquivo) Then
                 MsgBox("Arquivo de Importação dos Materiais não Localizado!", 48, My.Application.Info.Title)
@@ -211,12 +213,14 @@ Partial Public Class frm_Materiais_Promocao
             ' Otherwise the chosen file is imported as it is. The reader is closed before the
             ' chosen path is reopened.
             Dim Arq_Verifica As IO.StreamReader = IO.File.OpenText(Ds_Arquivo)
-            Dim Arq_Import As IO.StreamReader
 
             '-------------------------> Tratamento Arquivo Tipo Valtra para Padraonizar 
             If Mid(Arq_Verifica.ReadLine, 1, 8) = "?AGCONET" Then
                 Call Gera_leiaute_Padrao_Arquivo_Valtra(Ds_Arquivo, Caminho_Arquivo)
-
+                If Caminho_Arquivo = Ds_Arquivo Then
+                    Arq_Verifica.Close()
+                    Exit Sub
+                End If
             End If
 
             Arq_Verifica.Close()
@@ -315,6 +319,8 @@ Partial Public Class frm_Materiais_Promocao
 
         Catch ex As Exception
             Call Procedures.Trata_Erros(ex.Message + vbCrLf + "Natureza do Evento: " + MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            If Arq_Import IsNot Nothing Then Arq_Import.Close()
         End Try
     End Sub
 
@@ -326,10 +332,12 @@ Partial Public Class frm_Materiais_Promocao
     ''' </summary>
     Private Sub Gera_leiaute_Padrao_Arquivo_Valtra(Ds_Caminho_Arquivo, ByRef Ds_Caminho_Novo)
 
+        Dim Arq_Original As IO.StreamReader = Nothing
+        Dim Arq_Padrao As IO.StreamWriter = Nothing
         Try
-            Dim Arq_Original As IO.StreamReader = IO.File.OpenText(Ds_Caminho_Arquivo)
+            Arq_Original = IO.File.OpenText(Ds_Caminho_Arquivo)
             Dim Ds_Caminho_Arq = "C:\Exp\Lista_Promocao_Valtra.txt"
-            Dim Arq_Padrao As New IO.StreamWriter(Ds_Caminho_Arq, False, System.Text.Encoding.ASCII)
+            Arq_Padrao = New IO.StreamWriter(Ds_Caminho_Arq, False, System.Text.Encoding.ASCII)
             Dim Registro As String
             Dim Ds_Retorno As String = String.Empty
             Dim Rs_Pesq As New Recordset
@@ -458,6 +466,9 @@ Partial Public Class frm_Materiais_Promocao
             ' running.
             Call Procedures.Loading_Fim(False)
             Call Procedures.Trata_Erros(ex.Message + vbCrLf + "Natureza do Evento: " + MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            If Arq_Original IsNot Nothing Then Arq_Original.Close()
+            If Arq_Padrao IsNot Nothing Then Arq_Padrao.Close()
         End Try
 
     End Sub
