@@ -72,9 +72,9 @@ Partial Public Class frm_Materiais_Promocao
     End Sub
 
     Private Sub txt_Marca_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Marca.Validating
-        If String.IsNullOrEmpty(txt_Marca.Text) Then Exit Sub
+        If String.IsNullOrEmpty(txt_Marca.Text) OrElse Not IsNumeric(txt_Marca.Text) Then Exit Sub
 
-        ' Text that is not numeric makes CDbl throw. When no brand matches, the text and the label
+        ' Text that is not numeric is left without a lookup. When no brand matches, the text and the label
         ' keep their previous values.
         Dim marca = _contexto.BuscarTodosRegistros(Of BD.Tabelas.MaterialMarca).
             FirstOrDefault(Function(X) X.Codigo = CDbl(txt_Marca.Text))
@@ -152,10 +152,10 @@ Partial Public Class frm_Materiais_Promocao
             btnMarcarTodos.Text = If(btnMarcarTodos.Text = "Marcar Todos", "Desmarcar Todos", "Marcar Todos")
             If dgv_Detalhamento.Rows.Count > 0 Then
                 For Each row As DataGridViewRow In dgv_Detalhamento.Rows
-                    ' Each row's own value is flipped, so rows that are already ticked become
-                    ' unticked. The caption alternates on every click, whatever state the rows are
+                    ' Every row gets the same value: ticked when marking all, unticked when
+                    ' unmarking all. The caption alternates on every click, whatever state the rows are
                     ' in.
-                    dgv_Detalhamento.Rows(row.Index).Cells("Selecionado").Value = If(row.Cells("Selecionado").Value = 0, 1, 0)
+                    dgv_Detalhamento.Rows(row.Index).Cells("Selecionado").Value = If(btnMarcarTodos.Text = "Desmarcar Todos", 1, 0)
                 Next
             End If
         Catch ex As Exception
@@ -197,7 +197,9 @@ Partial Public Class frm_Materiais_Promocao
                     ' An end date equal to the start is accepted. An earlier end date only shows
                     ' the error icon and does not set e.Cancel, so focus can still leave the
                     ' field.
-                    If CDate(txtDataFimAjuste.Text) < CDate(txtDataInicioAjuste.Text) Then
+                    If Not IsDate(txtDataInicioAjuste.Text) Then
+                        Provider_Erro(frm_Principal.ErrorProvider, txtDataInicioAjuste, "A Data de Inínio a Promoção é Obrigatório.", ErrorIconAlignment.MiddleLeft)
+                    ElseIf CDate(txtDataFimAjuste.Text) < CDate(txtDataInicioAjuste.Text) Then
                         Provider_Erro(frm_Principal.ErrorProvider, txtDataFimAjuste, "A Data Final deve ser Maior que a Data Inicial da Promoção.", ErrorIconAlignment.MiddleLeft)
                     Else
                         Provider_Erro(frm_Principal.ErrorProvider, txtDataInicioAjuste, "", ErrorIconAlignment.MiddleLeft)
@@ -235,6 +237,9 @@ Partial Public Class frm_Materiais_Promocao
         If String.IsNullOrEmpty(txtDataFimAjuste.Text) Then
             mensagem += $"- Informe a Data Final para ajuste.{Environment.NewLine}"
         End If
+        If IsDate(txtDataInicioAjuste.Text) AndAlso IsDate(txtDataFimAjuste.Text) AndAlso CDate(txtDataFimAjuste.Text) < CDate(txtDataInicioAjuste.Text) Then
+            mensagem += $"- A Data Final deve ser Maior que a Data Inicial.{Environment.NewLine}"
+        End If
 
         ' Any text at all means that at least one restriction was found.
         If mensagem.Any Then
@@ -255,7 +260,7 @@ Partial Public Class frm_Materiais_Promocao
     Private Sub AjustarDatasPromocoes()
         ' DefaultButton2 makes "No" the default, so pressing Enter does not confirm the change.
         If MsgBox("Confirmar a alteração do período da promoção?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = MsgBoxResult.Yes Then
-            ' Before this point only non-empty date texts are checked. Text that is not a date
+            ' Before this point the date texts are checked for being non-empty and, when both are dates, for their order. Text that is not a date
             ' makes CDate throw, and btn_Ajustar_Click catches that.
             _materialRepositorio.AtualizaDatasPromocoes(CDate(txtDataInicioAjuste.Text), CDate(txtDataFimAjuste.Text), RetornarCodigoPromocoesSelecionadas)
             ' Reloads the grid so that it shows the promotions with their new dates.
