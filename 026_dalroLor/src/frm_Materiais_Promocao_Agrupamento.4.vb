@@ -216,6 +216,7 @@ Partial Public Class frm_Materiais_Promocao_Agrupamento
                 Abrir_RecordSet(MethodBase.GetCurrentMethod().Name, Me.Name, 0, rs_Tabela, Query)
                 Query = String.Empty
 
+                Try
                 If rs_Tabela.RecordCount = 0 Then
                     Provider_Erro(frm_Principal.ErrorProvider, txt_FrPagto, "Nenhum Registro com este Código", ErrorIconAlignment.MiddleLeft)
                     ' Cancelling keeps focus in the box until the code is found or the text is no
@@ -227,8 +228,10 @@ Partial Public Class frm_Materiais_Promocao_Agrupamento
                     Provider_Erro(frm_Principal.ErrorProvider, txt_FrPagto, "", ErrorIconAlignment.MiddleLeft)
                 End If
 
-                rs_Tabela.Close()
-                rs_Tabela = Nothing
+                Finally
+                    rs_Tabela.Close()
+                    rs_Tabela = Nothing
+                End Try
             Else
                 lbl_FrPagto.Text = ""
                 Provider_Erro(frm_Principal.ErrorProvider, txt_FrPagto, "", ErrorIconAlignment.MiddleLeft)
