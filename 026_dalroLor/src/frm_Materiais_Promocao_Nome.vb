@@ -311,7 +311,7 @@ Public Class frm_Materiais_Promocao_Nome
             frm_Principal.st_Status.Text = "Aguarde... Excluíndo Dados."
             Application.DoEvents()
 
-            If IsNumeric(txt_Codigo.Text) Then
+            If IsNumeric(txt_Codigo.Text) AndAlso TbPermissoes.Fields("X_EXCLUIR").Value = True Then
                 ' vbDefaultButton2 makes "No" the default, so Enter does not delete.
                 If MsgBox("Confirma Exclusão da Marca : " & txt_Nome.Text & "?", vbYesNo + vbQuestion + vbDefaultButton2, My.Application.Info.Title) = vbNo Then Exit Sub
                 Loading_Inicia(False)
@@ -522,6 +522,7 @@ Public Class frm_Materiais_Promocao_Nome
                 If btn_Editar.Enabled = False Then
                     If MsgBox("Salvar Registro?", vbYesNo + vbQuestion, My.Application.Info.Title) = vbYes Then
                         Gravar(0)
+                        If btn_Salvar.Enabled Then Exit Sub
                     End If
                 End If
             End If
