@@ -368,7 +368,7 @@ Public Class frm_Materiais_Reducao_Base_Calculo_ICMS
         Catch ex As Exception
             ' Drops the half-filled row so a later save does not carry over values from this
             ' failed attempt.
-            TbGrupo.CancelUpdate()
+            If TbGrupo.State = 1 AndAlso Not TbGrupo.BOF AndAlso Not TbGrupo.EOF Then TbGrupo.CancelUpdate()
             Trata_Erros(ex.Message & vbCrLf & _
                         "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, _
                         Me.Name, Nothing)
@@ -460,6 +460,7 @@ Public Class frm_Materiais_Reducao_Base_Calculo_ICMS
             End With
             'controle de campos em Localizar()
             Controla_Botoes(4)
+            Procedures.Loading_Fim(False)
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
             Trata_Erros(ex.Message & vbCrLf &
@@ -482,6 +483,7 @@ Public Class frm_Materiais_Reducao_Base_Calculo_ICMS
                 If btn_Editar.Enabled = False Then
                     If MsgBox("Salvar Registro?", (MsgBoxStyle.Question + MsgBoxStyle.YesNo), My.Application.Info.Title) = MsgBoxResult.Yes Then
                         Gravar(0)
+                        If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) = True Then Exit Sub
                     End If
                 End If
 
