@@ -62,7 +62,11 @@ Partial Public Class frm_Materiais_SubGrupo
                 End If
 
                 ' When the code already exists, the fields are written to the row the recordset is
-                ' on, so it must already be on that subgroup.
+                ' on, so it must already be on that subgroup. A code already taken by a subgroup
+                ' other than the one the recordset is on is replaced by the next free code first.
+                If (.BOF Or .EOF) OrElse CStr(.Fields("CD_SUBGRUPO").Value) <> Me.txt_Codigo.Text Then
+                    If Verifica_Existe(Me.txt_Codigo.Text, "TBL_MATERIAIS_SUBGRUPO", "CD_SUBGRUPO", 0) Then Me.txt_Codigo.Text = Busca_MaxItem("CD_SUBGRUPO", "TBL_MATERIAIS_SUBGRUPO", "")
+                End If
                 If Not Verifica_Existe(Me.txt_Codigo.Text, "TBL_MATERIAIS_SUBGRUPO", "CD_SUBGRUPO", 0) Then
                     .AddNew()
                     ' The creating user is set only on insert, while CD_USUARIOAT is set on every
@@ -316,7 +320,7 @@ Partial Public Class frm_Materiais_SubGrupo
         Catch Ex As Exception
             ' Discards the field edits still pending, so a failed save does not carry half-set
             ' values into the next Update on this reused recordset.
-            TbSubGrupo.CancelUpdate()
+            If TbSubGrupo.State <> ADODB.ObjectStateEnum.adStateClosed Then TbSubGrupo.CancelUpdate()
             Trata_Erros(Ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
 
