@@ -44,6 +44,7 @@ Partial Public Class frm_Materiais_SubGrupo
 
                     ' Cancelling Validating holds focus in this textbox until the code is found or
                     ' the text is made non-numeric.
+                    Try
                     If .RecordCount = 0 Then
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Gerencial_Pis_Retido, "Nenhum Registro com este Código", ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
@@ -54,7 +55,9 @@ Partial Public Class frm_Materiais_SubGrupo
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Gerencial_Pis_Retido, "", ErrorIconAlignment.MiddleLeft)
                     End If
 
-                    .Close()
+                    Finally
+                        If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
+                    End Try
                 End With
 
                 Rec = Nothing
@@ -136,6 +139,7 @@ Partial Public Class frm_Materiais_SubGrupo
                     Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rec, Sql)
                     Sql = String.Empty
 
+                    Try
                     If .RecordCount = 0 Then
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo_Cofins_Retido, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
@@ -144,7 +148,9 @@ Partial Public Class frm_Materiais_SubGrupo
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo_Cofins_Retido, "", ErrorIconAlignment.MiddleLeft)
                     End If
 
-                    .Close()
+                    Finally
+                        If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
+                    End Try
                 End With
 
                 Rec = Nothing
@@ -215,6 +221,7 @@ Partial Public Class frm_Materiais_SubGrupo
                     Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rec, Sql)
                     Sql = String.Empty
 
+                    Try
                     If .RecordCount = 0 Then
                         ' Unlike the cost centre message, this one has no trailing period.
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Gerencial_Cofins_Retido, "Nenhum Registro com este Código", ErrorIconAlignment.MiddleLeft)
@@ -224,7 +231,9 @@ Partial Public Class frm_Materiais_SubGrupo
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Gerencial_Cofins_Retido, "", ErrorIconAlignment.MiddleLeft)
                     End If
 
-                    .Close()
+                    Finally
+                        If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
+                    End Try
                 End With
 
                 Rec = Nothing
@@ -294,6 +303,7 @@ Partial Public Class frm_Materiais_SubGrupo
                     Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rec, Sql)
                     Sql = String.Empty
 
+                    Try
                     If .RecordCount = 0 Then
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo_Iss_Retido, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
@@ -302,7 +312,9 @@ Partial Public Class frm_Materiais_SubGrupo
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo_Iss_Retido, "", ErrorIconAlignment.MiddleLeft)
                     End If
 
-                    .Close()
+                    Finally
+                        If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
+                    End Try
                 End With
 
                 Rec = Nothing
@@ -371,6 +383,7 @@ Partial Public Class frm_Materiais_SubGrupo
                     Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rec, Sql)
                     Sql = String.Empty
 
+                    Try
                     If .RecordCount = 0 Then
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Gerencial_Iss_Retido, "Nenhum Registro com este Código", ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
@@ -379,7 +392,9 @@ Partial Public Class frm_Materiais_SubGrupo
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Gerencial_Iss_Retido, "", ErrorIconAlignment.MiddleLeft)
                     End If
 
-                    .Close()
+                    Finally
+                        If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
+                    End Try
                 End With
 
                 Rec = Nothing
@@ -452,6 +467,7 @@ Partial Public Class frm_Materiais_SubGrupo
                     Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rec, Sql)
                     Sql = String.Empty
 
+                    Try
                     If .RecordCount = 0 Then
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo_Inss_Retido, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
@@ -460,7 +476,9 @@ Partial Public Class frm_Materiais_SubGrupo
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo_Inss_Retido, "", ErrorIconAlignment.MiddleLeft)
                     End If
 
-                    .Close()
+                    Finally
+                        If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
+                    End Try
                 End With
 
                 Rec = Nothing
