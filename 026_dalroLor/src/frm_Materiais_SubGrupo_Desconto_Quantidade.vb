@@ -361,6 +361,7 @@ Public Class frm_Materiais_SubGrupo_Desconto_Quantidade
             If btn_Editar.Enabled = False Then
                If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton1, My.Application.Info.Title) = MsgBoxResult.Yes Then
                   Call Gravar(0)
+                  If btn_Salvar.Enabled Then Exit Sub
                End If
             End If
          End If
@@ -442,8 +443,8 @@ Public Class frm_Materiais_SubGrupo_Desconto_Quantidade
    End Sub
 
    ''' <summary>
-   ''' Renumbers CD_ITEM for every row of the subgroup as 1, 2, 3… in the order the recordset
-   ''' returns them. Each UPDATE matches on the row's old CD_ITEM. For example, items 1, 2, 4 left
+   ''' Renumbers CD_ITEM for every row of the subgroup as 1, 2, 3… in item order. Each UPDATE
+   ''' matches on the row's old CD_ITEM. For example, items 1, 2, 4 left
    ''' after deleting 3 become 1, 2, 3.
    ''' </summary>
    Private Sub Atualiza_Item()
@@ -454,7 +455,7 @@ Public Class frm_Materiais_SubGrupo_Desconto_Quantidade
             .ActiveConnection = CnBanco
             ' A client-side cursor gives a real RecordCount, which the check below depends on.
             .CursorLocation = CursorLocationEnum.adUseClient
-            SQL = "SELECT * FROM DBO.TBL_MATERIAIS_SUBGRUPO_DESCONTO_QUANTIDADE WHERE (CD_SUBGRUPO = " + Str(Val(ed_Subgrupo.Text)) + ")"
+            SQL = "SELECT * FROM DBO.TBL_MATERIAIS_SUBGRUPO_DESCONTO_QUANTIDADE WHERE (CD_SUBGRUPO = " + Str(Val(ed_Subgrupo.Text)) + ") ORDER BY CD_ITEM"
             Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbItens, SQL)
             SQL = String.Empty
 
@@ -612,6 +613,7 @@ Public Class frm_Materiais_SubGrupo_Desconto_Quantidade
          Select Case frm_Nome
             Case "CHAMOU_CADASTRO"
                If Codigo_Pesquisado > 0 Then
+                  Call Alinha_Header()
                   Call Localizar()
                   Exit Sub
                End If
