@@ -281,7 +281,7 @@ Public Class frm_Materiais_SubGrupo_Metas
             '
         Catch ex As Exception
             '
-            TbMateriais_FornecedorItens.CancelUpdate()
+            If TbMateriais_FornecedorItens.State = ADODB.ObjectStateEnum.adStateOpen Then TbMateriais_FornecedorItens.CancelUpdate()
             '
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name)
             '
@@ -647,6 +647,7 @@ Public Class frm_Materiais_SubGrupo_Metas
     Private Sub dgv_Detalhamento_DataError(sender As Object, e As DataGridViewDataErrorEventArgs) Handles dgv_Detalhamento.DataError
     End Sub
     Private Sub dgv_Detalhamento_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Detalhamento.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros_Decimal
         AddHandler e.Control.KeyPress, AddressOf Grid_Numeros_Decimal
     End Sub
     ''' <summary>
@@ -656,7 +657,7 @@ Public Class frm_Materiais_SubGrupo_Metas
     Private Sub dgv_Detalhamento_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgv_Detalhamento.CellContentClick
         Try
             '
-            If btn_Editar.Enabled = False Then
+            If btn_Editar.Enabled = False AndAlso TbPermissoes.Fields("X_EXCLUIR").Value = True Then
                 '
                 If dgv_Detalhamento.RowCount > 0 Then
                     '
