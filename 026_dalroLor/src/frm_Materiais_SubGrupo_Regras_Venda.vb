@@ -334,7 +334,7 @@ Public Class frm_Materiais_SubGrupo_Regras_Venda
         Catch Ex As Exception
             ' Discards the pending field changes so the recordset is not left in the middle of an
             ' edit after a failed save.
-            TbSolicitacaoItens.CancelUpdate()
+            If TbSolicitacaoItens.State = 1 Then TbSolicitacaoItens.CancelUpdate()
             Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name,
                           Me.Name, Nothing)
         End Try
@@ -509,7 +509,7 @@ Public Class frm_Materiais_SubGrupo_Regras_Venda
             End With
 
             Dim Qr_Select As String _
-                    = "SELECT * FROM DBO.TBL_MATERIAIS_SUBGRUPO_REGRAS_VENDA WHERE (CD_SUBGRUPO = " & Numero_Sql(Me.ed_SubGrupo.Text) & ")"
+                    = "SELECT * FROM DBO.TBL_MATERIAIS_SUBGRUPO_REGRAS_VENDA WHERE (CD_SUBGRUPO = " & Numero_Sql(Me.ed_SubGrupo.Text) & ") ORDER BY CD_ITEM"
             Call Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Name, 0, TbItens, Qr_Select)
             Qr_Select = String.Empty
 
@@ -618,8 +618,9 @@ Public Class frm_Materiais_SubGrupo_Regras_Venda
         Try
             Dim Frm_Ant As String = frm_Nome        ' Verifica Formulário de Origem
             ' When opened from a general register with a code, the record is loaded directly.
-            ' Header alignment and maximising happen only in the other branch.
+            ' Maximising happens only in the other branch.
             If Frm_Ant = "CHAMOU_CADASTRO" AndAlso Codigo_Pesquisado > 0 Then
+                Call Alinha_Header()
                 Call Localizar()                  'Chamada de um Cadastro Geral
             Else
                 Call Alinha_Header()
