@@ -9,6 +9,7 @@ Public Class frm_Materiais_Tipos_Servicos
     ''' </summary>
     Private Vetor_Dados_Atual As String() = New String(0) {}
     Private Vetor_Dados_Anterior As String() = New String(0) {}
+    Private Codigo_Dados_Anterior As String = ""
 #Region "Processos"
     Private Function Get_Permissao_User_OLD() As Byte
         Try
@@ -72,7 +73,7 @@ Public Class frm_Materiais_Tipos_Servicos
                             btn_Salvar.Enabled = True
                             ' Excluir is enabled so a record being created can be discarded.
                             ' Excluir itself chooses between delete and discard by whether
-                            ' txt_Codigo holds a number.
+                            ' txt_Codigo holds the code of the record last loaded.
                             btn_Excluir.Enabled = True
                         Else
                             Habilita_Campo(2, Me)
@@ -83,6 +84,7 @@ Public Class frm_Materiais_Tipos_Servicos
                         ' a diff against the record that was on screen before.
                         ReDim Vetor_Dados_Atual(0)
                         ReDim Vetor_Dados_Anterior(0)
+                        Codigo_Dados_Anterior = ""
                         btn_Novo.Enabled = False
                         btn_Editar.Enabled = False
                         btn_Cancelar.Enabled = True
@@ -132,6 +134,7 @@ Public Class frm_Materiais_Tipos_Servicos
                             Grava_Vetor_Dados_Tela(Me, "TBL_SERVICOS_LISTA_SERVICOS", txt_Codigo.Text, Vetor_Dados_Atual, Vetor_Dados_Anterior)
                         End If
                         Vetor_Dados_Anterior = Vetor_Dados_Atual
+                        Codigo_Dados_Anterior = txt_Codigo.Text
                 End Select
             End If
             frm_Principal.st_Status.Text = "Pronto."
@@ -160,10 +163,10 @@ Public Class frm_Materiais_Tipos_Servicos
     Private Sub Relatorio()
         Try
             ' A record not yet saved is saved first, because the report filter needs its code in
-            ' the table. If the box still holds no number afterwards, nothing is printed.
+            ' the table. If no record exists for the code afterwards, nothing is printed.
             If IsNumeric(txt_Codigo.Text) = False Then
                 Gravar(0)
-                If IsNumeric(txt_Codigo.Text) = False Then Exit Sub
+                If IsNumeric(txt_Codigo.Text) = False OrElse Verifica_Existe(txt_Codigo.Text, "TBL_SERVICOS_LISTA_SERVICOS", "CD_LISTA") = False Then Exit Sub
             Else
                 ' An unsaved edit of an existing record is offered for saving so the report
                 ' matches the screen.
@@ -216,7 +219,7 @@ Public Class frm_Materiais_Tipos_Servicos
             If btn_Excluir.Enabled = False Then Exit Sub
             frm_Principal.st_Status.Text = "Aguarde... Excluíndo Dados."
             Application.DoEvents()
-            If IsNumeric(txt_Codigo.Text) = True Then
+            If IsNumeric(txt_Codigo.Text) = True And txt_Codigo.Text = Codigo_Dados_Anterior Then
                 ' DefaultButton2 makes No the Enter choice for the delete.
                 If MsgBox("Confirma Exclusão do Tipo Lista Serviço : " & txt_Descricao_Servico.Text & "?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = MsgBoxResult.No Then Exit Sub
                 Loading_Inicia(False)
@@ -312,7 +315,7 @@ Public Class frm_Materiais_Tipos_Servicos
         Catch Ex As Exception
             ' Drops a pending AddNew or pending field edits so TbTipo is not left mid-edit after a
             ' failed save.
-            TbTipo.CancelUpdate()
+            If TbTipo.State = 1 AndAlso Not TbTipo.BOF AndAlso Not TbTipo.EOF Then TbTipo.CancelUpdate()
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
         End Try
     End Sub
@@ -369,6 +372,7 @@ Public Class frm_Materiais_Tipos_Servicos
                 End If
             End If
             Controla_Botoes(4)
+            Loading_Fim(False)
             frm_Principal.st_Status.Text = "Pronto."
         Catch Ex As Exception
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
@@ -383,7 +387,10 @@ Public Class frm_Materiais_Tipos_Servicos
             If Comando = 0 Then
                 If btn_Novo.Enabled = False Then Exit Sub
                 If btn_Editar.Enabled = False Then
-                    If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then Gravar(0)
+                    If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then
+                        Gravar(0)
+                        If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) = True Then Exit Sub
+                    End If
                 End If
             End If
             ' After a delete, closing TbTipo keeps the next Gravar from writing through the
