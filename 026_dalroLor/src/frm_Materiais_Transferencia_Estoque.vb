@@ -351,7 +351,7 @@ Public Class frm_Materiais_Transferencia_Estoque
         Catch ex As Exception
             ' This drops pending field changes so a failed save is not carried into the next
             ' Update.
-            TbMarca.CancelUpdate()
+            If TbMarca.State = 1 AndAlso Not TbMarca.BOF AndAlso Not TbMarca.EOF Then TbMarca.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -459,7 +459,10 @@ Public Class frm_Materiais_Transferencia_Estoque
                 ' A disabled btn_Editar means an unsaved entry, so the user is offered to save it
                 ' before the screen is cleared.
                 If Me.btn_Editar.Enabled = False Then
-                    If MsgBox("Salvar Registro?", vbQuestion + vbYesNo, My.Application.Info.Title) = vbYes Then Call Gravar(0)
+                    If MsgBox("Salvar Registro?", vbQuestion + vbYesNo, My.Application.Info.Title) = vbYes Then
+                        Call Gravar(0)
+                        If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) = True Then Exit Sub
+                    End If
                 End If
             End If
 
