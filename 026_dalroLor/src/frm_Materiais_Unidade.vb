@@ -179,7 +179,7 @@ Public Class frm_Materiais_Unidade
             If Not IsNumeric(txt_Codigo.Text) Then
                 Call Gravar(0)
 
-                If Not IsNumeric(txt_Codigo.Text) Then
+                If Not IsNumeric(txt_Codigo.Text) OrElse Not Verifica_Existe(txt_Codigo.Text, "TBL_MATERIAIS_UNIDADE", "CD_UNIDADE") Then
                     Exit Sub
                 End If
             Else
@@ -339,7 +339,10 @@ Public Class frm_Materiais_Unidade
 
             End If
 
-            If Not Verifica_Existe(txt_Codigo.Text, "TBL_MATERIAIS_UNIDADE", "CD_UNIDADE") Then
+            If TbUnidade.BOF OrElse TbUnidade.EOF OrElse CDbl(TbUnidade.Fields("CD_UNIDADE").Value) <> CDbl(txt_Codigo.Text) Then
+                If Verifica_Existe(txt_Codigo.Text, "TBL_MATERIAIS_UNIDADE", "CD_UNIDADE") Then
+                    txt_Codigo.Text = Busca_MaxItem("CD_UNIDADE", "TBL_MATERIAIS_UNIDADE")
+                End If
                 TbUnidade.AddNew()
                 TbUnidade.Fields("CD_USUARIO").Value = Codigo_Usuario
             End If
@@ -401,7 +404,7 @@ Public Class frm_Materiais_Unidade
             frm_Principal.st_Status.Text = "Pronto."
 
         Catch ex As Exception
-            TbUnidade.CancelUpdate()
+            If TbUnidade.State = 1 AndAlso Not TbUnidade.BOF AndAlso Not TbUnidade.EOF Then TbUnidade.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name)
         End Try
     End Sub
@@ -532,6 +535,7 @@ Public Class frm_Materiais_Unidade
             End If
 
             Call Controla_Botoes(4)
+            Call Loading_Fim(False)
 
             frm_Principal.st_Status.Text = "Pronto."
 
@@ -575,6 +579,7 @@ Public Class frm_Materiais_Unidade
                 If btn_Editar.Enabled = False Then
                     If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then
                         Call Gravar(0)
+                        If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) = True Then Exit Sub
                     End If
                 End If
 
@@ -1180,7 +1185,7 @@ Public Class frm_Materiais_Unidade
         Try
             If txt_NrFator_Conversao.Text = txt_DescCampo Then Exit Sub
 
-            If Convert.ToDecimal(txt_NrFator_Conversao.Text) > 1 Then
+            If IsNumeric(txt_NrFator_Conversao.Text) AndAlso Convert.ToDecimal(txt_NrFator_Conversao.Text) > 1 Then
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_Abreviatura, "", ErrorIconAlignment.MiddleLeft)
             End If
             Call Formata_Campos()
