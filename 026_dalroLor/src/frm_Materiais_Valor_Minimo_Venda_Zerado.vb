@@ -104,7 +104,7 @@ Public Class frm_Materiais_Valor_Minimo_Venda_Zerado
     Try
       For I As Integer = 0 To dgv_Materiais.RowCount - 1
         Dim codMaterial = dgv_Materiais.Rows(I).Cells.Item("CD_MATERIAL").Value
-        Dim valor = CType(dgv_Materiais.Rows(I).Cells.Item("novoValor").Value, Decimal)
+        Dim valor = If(IsDBNull(dgv_Materiais.Rows(I).Cells.Item("novoValor").Value), 0D, CType(dgv_Materiais.Rows(I).Cells.Item("novoValor").Value, Decimal))
         ' An empty cell converts to 0, so blank, zero and negative entries are skipped and those
         ' products stay on the zero-price list.
         If valor > 0 Then
