@@ -380,7 +380,7 @@ Public Class frm_Mensagem
         Catch Ex As Exception
             ' Drops any pending AddNew or edit so the open recordset is not left holding a
             ' half-written row.
-            TbMensagem.CancelUpdate()
+            If TbMensagem.State = 1 Then TbMensagem.CancelUpdate()
             Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
 
@@ -431,6 +431,7 @@ Public Class frm_Mensagem
             If Me.ActiveControl IsNot Nothing Then txt_DescCampo = Me.ActiveControl.Text
             Call Controla_Botoes(4)
             frm_Principal.st_Status.Text = "Pronto."
+            Call Loading_Fim(False)
 
         Catch Ex As Exception
             Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
