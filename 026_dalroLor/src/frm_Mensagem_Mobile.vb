@@ -78,7 +78,7 @@ Public Class frm_Mensagem_Mobile
                 For Each Codigo As String In Split(txt_Usuario.Text, ";")
                     If IsNumeric(Codigo) Then Codigos.Add(CLng(Codigo).ToString())
                 Next
-                strFiltro = strFiltro & " AND (CD_CODUSUARIO = " + String.Join(" OR CD_CODUSUARIO = ", Codigos) + ")"
+                If Codigos.Count > 0 Then strFiltro = strFiltro & " AND (CD_CODUSUARIO = " + String.Join(" OR CD_CODUSUARIO = ", Codigos) + ")"
             End If
 
             Select Case cmb_Status.SelectedIndex
@@ -215,6 +215,7 @@ Public Class frm_Mensagem_Mobile
                 Dim CmdLocal As New ADODB.Recordset
                 Dim Sql As String = ""
 
+                Try
                 With CmdLocal
                     .ActiveConnection = CnBanco
                     .CursorLocation = CursorLocationEnum.adUseClient
@@ -246,10 +247,16 @@ Public Class frm_Mensagem_Mobile
 
                 End With
 
+                Catch
+                    ' Close refuses a recordset whose failed Update left its new row pending.
+                    If CmdLocal.State = ObjectStateEnum.adStateOpen AndAlso Not CmdLocal.BOF AndAlso Not CmdLocal.EOF Then CmdLocal.CancelUpdate()
+                    Throw
+                Finally
                 If CmdLocal.State = ObjectStateEnum.adStateOpen Then
                     CmdLocal.Close()
                 End If
                 CmdLocal = Nothing
+                End Try
             End If
         Catch ex As Exception
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
