@@ -576,7 +576,7 @@ Public Class frm_Materiais_Almoxarifado
 
             ' Discards the pending AddNew or edit so that the recordset is not left in edit mode
             ' after a failure.
-            TbAlmoxarifado.CancelUpdate()
+            If TbAlmoxarifado.State = 1 AndAlso Not TbAlmoxarifado.BOF AndAlso Not TbAlmoxarifado.EOF Then TbAlmoxarifado.CancelUpdate()
 
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name,
                         Name, Nothing)
@@ -689,7 +689,13 @@ Public Class frm_Materiais_Almoxarifado
 
                 If btn_Editar.Enabled = False Then
 
-                    If MsgBox("Salvar Registro?", vbQuestion + vbYesNo, My.Application.Info.Title) = vbYes Then Call Gravar(0)
+                    If MsgBox("Salvar Registro?", vbQuestion + vbYesNo, My.Application.Info.Title) = vbYes Then
+
+                        Call Gravar(0)
+
+                        If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) = True Then Exit Sub
+
+                    End If
 
                 End If
 
