@@ -451,7 +451,7 @@ Public Class frm_Materiais_Estoque_Minimo_Filial
 
         Catch Excecao As Exception
             ' Discards a pending AddNew or edit so the recordset is not left mid-update.
-            TbEstoque_Minimo.CancelUpdate()
+            If TbEstoque_Minimo.State = 1 AndAlso Not TbEstoque_Minimo.BOF AndAlso Not TbEstoque_Minimo.EOF Then TbEstoque_Minimo.CancelUpdate()
             Trata_Erros(Excecao.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name)
 
         End Try
@@ -578,7 +578,10 @@ Public Class frm_Materiais_Estoque_Minimo_Filial
                 ' Se mudou e Não Clicou salvar
                 If Not btn_Editar.Enabled Then
                     Resposta = MsgBox("Salvar Registro?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, My.Application.Info.Title)
-                    If Resposta = vbYes Then Call Gravar(0)
+                    If Resposta = vbYes Then
+                        Call Gravar(0)
+                        If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) Then Exit Sub
+                    End If
                 End If
             End If
 
