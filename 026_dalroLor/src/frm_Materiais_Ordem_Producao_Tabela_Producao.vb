@@ -475,7 +475,7 @@ Public Class frm_Materiais_Ordem_Producao_Tabela_Producao
 
             ' Discards a pending AddNew or edit so the next save does not start from a
             ' half-changed row.
-            TbTabela_Ordem_Producao_Produzido.CancelUpdate()
+            If TbTabela_Ordem_Producao_Produzido.State = 1 AndAlso Not TbTabela_Ordem_Producao_Produzido.BOF AndAlso Not TbTabela_Ordem_Producao_Produzido.EOF Then TbTabela_Ordem_Producao_Produzido.CancelUpdate()
 
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name)
 
