@@ -644,6 +644,10 @@ Public Class frm_Materiais_Ordem_Producao_Tabela_Producao
                         Case MsgBoxResult.Yes
 
                             Call Gravar(0)
+                            If btn_Salvar.Enabled = True Then
+                                e.Cancel = True
+                                Exit Sub
+                            End If
 
                         Case MsgBoxResult.No
 
