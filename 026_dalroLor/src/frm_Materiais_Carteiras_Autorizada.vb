@@ -375,7 +375,7 @@ Public Class frm_Materiais_Carteiras_Autorizada
         Catch ex As System.Exception
             ' Discards pending field values on the recordset, so a failed save does not leave them
             ' to be sent by the next Update.
-            TbEntidades_Dependentes.CancelUpdate()
+            If TbEntidades_Dependentes.State = ADODB.ObjectStateEnum.adStateOpen AndAlso Not TbEntidades_Dependentes.BOF AndAlso Not TbEntidades_Dependentes.EOF Then TbEntidades_Dependentes.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name)
         End Try
     End Sub
@@ -451,6 +451,7 @@ Public Class frm_Materiais_Carteiras_Autorizada
                 If (btn_Editar.Enabled = False) Then
                     If MsgBox("Salvar Registro?", vbQuestion + vbYesNo, My.Application.Info.Title) = vbYes Then
                         Call Gravar(0)
+                        If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) = True Then Exit Sub
                     End If
                 End If
             End If
@@ -566,7 +567,7 @@ Public Class frm_Materiais_Carteiras_Autorizada
 
                 .ActiveConnection = ConexaoBd.CnBanco
 
-                .CursorLocation = CursorLocationEnum.adUseClientBatch : SQL = "SELECT * FROM DBO.TBL_MATERIAIS_CARTEIRA_AUTORIZADAS WHERE (CD_MATERIAL = " & Codigo_Material & ")"
+                .CursorLocation = CursorLocationEnum.adUseClientBatch : SQL = "SELECT * FROM DBO.TBL_MATERIAIS_CARTEIRA_AUTORIZADAS WHERE (CD_MATERIAL = " & Codigo_Material & ") ORDER BY CD_ITEM"
 
                 Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, Tb_MaxItem, SQL)
 
