@@ -409,7 +409,7 @@ Public Class frm_Materiais_Formas_Dispositivo_Peso
 
         Catch ex As Exception
             'Tratamento de Erros
-            TbDispositivo.CancelUpdate()
+            If TbDispositivo.State = ADODB.ObjectStateEnum.adStateOpen AndAlso Not TbDispositivo.BOF AndAlso Not TbDispositivo.EOF Then TbDispositivo.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name)
         End Try
     End Sub
@@ -488,6 +488,7 @@ Public Class frm_Materiais_Formas_Dispositivo_Peso
 
             'Controla Botões
             Controla_Botoes(4)
+            Loading_Fim(False)
 
             'Mostra Mensagem de Proseesamento.
             frm_Principal.st_Status.Text = "Pronto."
@@ -512,7 +513,10 @@ Public Class frm_Materiais_Formas_Dispositivo_Peso
 
                 'Verifica se Dados Devem Ser Salvos Antes de Limpar Objetos
                 If btn_Editar.Enabled = False Then
-                    If MsgBox("Salvar Registro?", vbQuestion + vbYesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then Gravar(0)
+                    If MsgBox("Salvar Registro?", vbQuestion + vbYesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then
+                        Gravar(0)
+                        If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) = True Then Exit Sub
+                    End If
                 End If
             End If
 
