@@ -51,7 +51,7 @@ Partial Public Class frm_Materiais_Dados_Adicionais
 
                 ' With no record, only the code and description passed in through Cod_Material and
                 ' Desc_Entidade are shown before exiting. This path skips Controla_Botoes(4) and
-                ' the final "Pronto." status, and it is the only path that calls Loading_Fim.
+                ' the final "Pronto." status.
                 If .RecordCount <= 0 Then
 
                     Call Loading_Fim(False)
@@ -370,6 +370,8 @@ Partial Public Class frm_Materiais_Dados_Adicionais
                 If IsDBNull(.Fields("DS_MATERIAL").Value) = False Then Me.lbl_Material.Text = .Fields("DS_MATERIAL").Value
 
             End With
+
+            Call Loading_Fim(False)
 
             Controla_Botoes(4)
 
