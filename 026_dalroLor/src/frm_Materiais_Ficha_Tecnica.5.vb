@@ -154,9 +154,13 @@ Partial Public Class frm_Materiais_Ficha_Tecnica
                             e.Cancel = True
                             Return
                         Case Is = MsgBoxResult.Yes
-                            ' After saving, the close still goes through the ErrorProvider check
-                            ' below, so a save that leaves field errors keeps the form open.
+                            ' A save that did not complete keeps the form open; after a save, the
+                            ' close still goes through the ErrorProvider check below.
                             Call Gravar(0)
+                            If btn_Salvar.Enabled = True Then
+                                e.Cancel = True
+                                Return
+                            End If
                         Case Is = MsgBoxResult.No
                             ' Clearing the errors first lets the check below allow the close when
                             ' the user discards changes.

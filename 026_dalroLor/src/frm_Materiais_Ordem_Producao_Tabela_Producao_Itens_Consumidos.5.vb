@@ -181,6 +181,10 @@ Partial Public Class frm_Materiais_Ordem_Producao_Tabela_Producao_Itens_Consumid
                             Exit Sub
                         Case MsgBoxResult.Yes
                             Gravar(0)
+                            If btn_Salvar.Enabled = True Then
+                                e.Cancel = True
+                                Exit Sub
+                            End If
                         Case MsgBoxResult.No
                             frm_Principal.ErrorProvider.Clear()
                             If e.CloseReason = CloseReason.MdiFormClosing Then
