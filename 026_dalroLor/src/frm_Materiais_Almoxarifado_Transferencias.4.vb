@@ -150,6 +150,7 @@ Partial Public Class frm_Materiais_Almoxarifado_Transferencias
             If Comando = 0 AndAlso btn_Novo.Enabled AndAlso Not btn_Editar.Enabled AndAlso IsNumeric(lbl_Cod.Text) Then
                 If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then
                     Call Gravar(Comando)
+                    If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) = True Then Exit Sub
                 End If
             End If
 
