@@ -260,7 +260,7 @@ Public Class frm_Entidades_Metas
 
             End If
         Catch ex As Exception
-            TbMateriais_FornecedorItens.CancelUpdate()
+            If TbMateriais_FornecedorItens.State = 1 Then TbMateriais_FornecedorItens.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -667,11 +667,13 @@ Public Class frm_Entidades_Metas
     End Sub
     Private Sub dgv_Detalhamento_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles _
         dgv_Detalhamento.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, New KeyPressEventHandler(AddressOf Grid_Numeros_Decimal)
         AddHandler e.Control.KeyPress, New KeyPressEventHandler(AddressOf Grid_Numeros_Decimal)
     End Sub
     Private Sub dgv_Detalhamento_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgv_Detalhamento.CellContentClick
         Try
             If btn_Editar.Enabled Then Exit Sub
+            If TbPermissoes.Fields("X_EXCLUIR").Value = False Then Exit Sub
 
             If dgv_Detalhamento.RowCount <= 0 Then Exit Sub
 
