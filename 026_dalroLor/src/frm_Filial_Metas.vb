@@ -277,7 +277,7 @@ Public Class frm_Filial_Metas
             My.Forms.frm_Principal.st_Status.Text = "Gravação Concluída com Sucesso."
             st_Status.Text = "Pronto."
         Catch Ex As Exception
-            TbMateriais_FornecedorItens.CancelUpdate()
+            If TbMateriais_FornecedorItens.State = 1 Then TbMateriais_FornecedorItens.CancelUpdate()
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -639,13 +639,18 @@ Public Class frm_Filial_Metas
     End Sub
     Private Sub dgv_Detalhamento_EditingControlShowing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgv_Detalhamento.EditingControlShowing
         ' What can be typed in the cell editor is filtered through Grid_Numeros_Decimal.
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros_Decimal
         AddHandler e.Control.KeyPress, AddressOf Grid_Numeros_Decimal
     End Sub
     Private Sub dgv_Detalhamento_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgv_Detalhamento.CellContentClick
         Try
             ' Row removal is only acted on while editing, that is, while the Edit button is
-            ' disabled.
+            ' disabled, and only for a user with the delete right.
             If btn_Editar.Enabled = True Then
+                Exit Sub
+            End If
+
+            If TbPermissoes.Fields("X_EXCLUIR").Value = False Then
                 Exit Sub
             End If
 
