@@ -302,7 +302,7 @@ Public Class frm_Filial_Metas_Comissao
 
         Catch EX_Error As Exception
 
-            TbMateriais_FornecedorItens.CancelUpdate()
+            If TbMateriais_FornecedorItens.State = 1 Then TbMateriais_FornecedorItens.CancelUpdate()
 
             Call Trata_Erros(EX_Error.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
 
@@ -828,19 +828,22 @@ Public Class frm_Filial_Metas_Comissao
     Private Sub dgv_Detalhamento_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgv_Detalhamento.EditingControlShowing
         ' All other visible text columns are ReadOnly, so in practice this key filter only applies
         ' to % Desconto and % Comissão.
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros_Decimal
         AddHandler e.Control.KeyPress, AddressOf Grid_Numeros_Decimal
     End Sub
     Private Sub dgv_Detalhamento_CellContentClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles dgv_Detalhamento.CellContentClick
 
         Try
 
-            ' Removing only works while Edit is disabled, that is, after New or Edit. In view
-            ' mode, clicks on Remover are ignored.
+            ' Removing only works while Edit is disabled, that is, after New or Edit, and only
+            ' for a user with the delete right. Other clicks on Remover are ignored.
             If btn_Editar.Enabled = True Then
 
                 Exit Sub
 
             End If
+
+            If TbPermissoes.Fields("X_EXCLUIR").Value = False Then Exit Sub
 
             If Me.dgv_Detalhamento.RowCount <= 0 Then Exit Sub
 
