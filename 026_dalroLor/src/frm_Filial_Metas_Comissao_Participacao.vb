@@ -167,7 +167,7 @@ Public Class frm_Filial_Metas_Comissao_Participacao
             frm_Principal.st_Status.Text = "Gravação Concluída com Sucesso."
             Me.st_Status.Text = "Pronto."
         Catch Ex As Exception
-            Me.TbMateriais_FornecedorItens.CancelUpdate()
+            If Me.TbMateriais_FornecedorItens.State = 1 Then Me.TbMateriais_FornecedorItens.CancelUpdate()
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name)
         End Try
     End Sub
@@ -391,11 +391,13 @@ Public Class frm_Filial_Metas_Comissao_Participacao
     Private Sub dgv_Detalhamento_DataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles dgv_Detalhamento.DataError
     End Sub
     Private Sub dgv_Detalhamento_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgv_Detalhamento.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros_Decimal
         AddHandler e.Control.KeyPress, AddressOf Grid_Numeros_Decimal
     End Sub
     Private Sub dgv_Detalhamento_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgv_Detalhamento.CellContentClick
         Try
             If Me.btn_Editar.Enabled = True Or Me.dgv_Detalhamento.RowCount <= 0 Then Exit Sub
+            If TbPermissoes.Fields("X_EXCLUIR").Value = False Then Exit Sub
             Dim SQL As String
             frm_Principal.st_Status.Text = "Aguarde... Excluíndo Dados."
             Application.DoEvents()
