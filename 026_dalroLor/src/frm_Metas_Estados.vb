@@ -284,7 +284,7 @@ Public Class frm_Metas_Estados
             End If
 
         Catch em As Exception
-            TbEstadosMetasItens.CancelUpdate()
+            If TbEstadosMetasItens.State = 1 Then TbEstadosMetasItens.CancelUpdate()
             Call Trata_Erros(em.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -687,6 +687,7 @@ Public Class frm_Metas_Estados
 
     Private Sub dgv_Detalhamento_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Detalhamento.EditingControlShowing
         ' The cell editor's keys are filtered through Grid_Numeros_Decimal.
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros_Decimal
         AddHandler e.Control.KeyPress, AddressOf Grid_Numeros_Decimal
     End Sub
 
@@ -694,11 +695,13 @@ Public Class frm_Metas_Estados
         Try
 
 
-            ' Removal is only processed while editing or adding (Editar disabled). In browse mode
-            ' clicks on the button column do nothing.
+            ' Removal is only processed while editing or adding (Editar disabled), and only for a
+            ' user with the delete right. Otherwise clicks on the button column do nothing.
             If btn_Editar.Enabled = True Then
                 Exit Sub
             End If
+
+            If TbPermissoes.Fields("X_EXCLUIR").Value = False Then Exit Sub
 
             If dgv_Detalhamento.RowCount <= 0 Then Exit Sub
 
