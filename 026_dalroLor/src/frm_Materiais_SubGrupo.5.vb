@@ -33,6 +33,7 @@ Partial Public Class frm_Materiais_SubGrupo
                     strSQL = String.Empty
 
 
+                    Try
                     If .RecordCount = 0 Then
                         Provider_Erro(frm_Principal.ErrorProvider, txt_CME_FUF, "Nenhuma Natureza com este Código.", Windows.Forms.ErrorIconAlignment.MiddleLeft)
                         ' Cancelling keeps focus in this box until the user enters a code that
@@ -44,9 +45,11 @@ Partial Public Class frm_Materiais_SubGrupo
                         lbl_CME_FUF.Text = .Fields("DS_CME").Value
                         Provider_Erro(frm_Principal.ErrorProvider, txt_CME_FUF, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
                     End If
-                    .Close()
-                    ' Rst is released after Close on the success path. On an exception the Catch
-                    ' block runs instead and neither step is reached.
+                    Finally
+                        If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
+                    End Try
+                    ' Rst is closed in the Finally on every path; it is released here only on the
+                    ' success path.
                     Rst = Nothing
                 End With
             Else
@@ -107,6 +110,7 @@ Partial Public Class frm_Materiais_SubGrupo
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Name, 0, Rst, strSQL)
                     strSQL = String.Empty
 
+                    Try
                     If .RecordCount = 0 Then
                         Provider_Erro(frm_Principal.ErrorProvider, txt_CME_DUF, "Nenhuma Natureza com este Código.", Windows.Forms.ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
@@ -114,7 +118,9 @@ Partial Public Class frm_Materiais_SubGrupo
                         lbl_CME_DUF.Text = .Fields("DS_CME").Value
                         Provider_Erro(frm_Principal.ErrorProvider, txt_CME_DUF, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
                     End If
-                    .Close()
+                    Finally
+                        If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
+                    End Try
                     ' The recordset is closed before the reference is dropped.
                     Rst = Nothing
                 End With
@@ -285,6 +291,7 @@ Partial Public Class frm_Materiais_SubGrupo
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Name, 0, Rst, strSQL)
                     strSQL = String.Empty
 
+                    Try
                     If .RecordCount = 0 Then
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Ctb, "Nenhum Registro Encontrado com este Código.", Windows.Forms.ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
@@ -292,7 +299,9 @@ Partial Public Class frm_Materiais_SubGrupo
                         lbl_Conta_Ctb.Text = .Fields("DS_CONTA").Value
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Ctb, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
                     End If
-                    .Close()
+                    Finally
+                        If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
+                    End Try
                     Rst = Nothing
 
                 End With
@@ -391,6 +400,7 @@ Partial Public Class frm_Materiais_SubGrupo
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Name, 0, Rst, strSQL)
                     strSQL = String.Empty
 
+                    Try
                     If .RecordCount = 0 Then
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Gerencial_Entrada, "Nenhum Registro com este Código", Windows.Forms.ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
@@ -398,7 +408,9 @@ Partial Public Class frm_Materiais_SubGrupo
                         lbl_Conta_Gerencial_Entrada.Text = .Fields("DS_CONTA_GERENCIAL").Value
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Gerencial_Entrada, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
                     End If
-                    .Close()
+                    Finally
+                        If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
+                    End Try
                     Rst = Nothing
                 End With
             Else
@@ -467,6 +479,7 @@ Partial Public Class frm_Materiais_SubGrupo
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Name, 0, Rst, strSQL)
                     strSQL = String.Empty
 
+                    Try
                     If .RecordCount = 0 Then
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo_Venda, "Nenhum Registro com este Código.", Windows.Forms.ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
@@ -474,7 +487,9 @@ Partial Public Class frm_Materiais_SubGrupo
                         lbl_Centro_Custo_Venda.Text = .Fields("DS_CENTRO_CUSTO").Value
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo_Venda, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
                     End If
-                    .Close()
+                    Finally
+                        If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
+                    End Try
                     Rst = Nothing
                 End With
             Else

@@ -36,6 +36,7 @@ Partial Public Class frm_Materiais_SubGrupo
                     sql = "SELECT DS_CONTA_GERENCIAL FROM DBO.TBL_CONTABIL_PLANO_CONTAS_GERENCIAL WHERE CD_CONTA_GERENCIAL = " & txt_Conta_Gerencial_Saida.Text & " AND CD_EMPRESA = " & Codigo_Empresa
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, RsGerencial, sql)
                     sql = String.Empty
+                    Try
                     If .RecordCount = 0 Then
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Gerencial_Saida, "Nenhum Registro com este Código", ErrorIconAlignment.MiddleLeft)
                         ' Keeping Cancel set holds focus here. Any exception goes to the Catch
@@ -45,7 +46,9 @@ Partial Public Class frm_Materiais_SubGrupo
                         lbl_Conta_Gerencial_Saida.Text = .Fields("DS_CONTA_GERENCIAL").Value
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Gerencial_Saida, "", ErrorIconAlignment.MiddleLeft)
                     End If
-                    .Close()
+                    Finally
+                        If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
+                    End Try
                 End With
                 RsGerencial = Nothing
             End If
@@ -123,6 +126,7 @@ Partial Public Class frm_Materiais_SubGrupo
                     .CursorLocation = CursorLocationEnum.adUseClient
                     Dim sql As String = $"SELECT DS_CONTA FROM DBO.TBL_CONTABIL_PLANO_CONTAS WHERE CD_CONTA = {txt_Conta_Ctb_APrazo.Text} AND CD_EMPRESA = {Codigo_Empresa} AND X_TIPO = 0 "
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, RsContabil, sql)
+                    Try
                     If .RecordCount = 0 Then
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Ctb_APrazo, "Nenhum Registro Encontrado com este Código.", ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
@@ -130,7 +134,9 @@ Partial Public Class frm_Materiais_SubGrupo
                         lbl_Conta_Ctb_APrazo.Text = .Fields("DS_CONTA").Value
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Ctb_APrazo, "", ErrorIconAlignment.MiddleLeft)
                     End If
-                    .Close()
+                    Finally
+                        If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
+                    End Try
                 End With
                 RsContabil = Nothing
             End If
@@ -231,6 +237,7 @@ Partial Public Class frm_Materiais_SubGrupo
                     sql = "SELECT DS_CENTRO_CUSTO FROM DBO.SEL_CUSTOS_CENTRO_CUSTOS WHERE CD_CENTRO_CUSTO = " & txt_Centro_Custo_Compra.Text & " AND CD_EMPRESA = " & Codigo_Empresa & " AND X_ATIVO = 1"
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rs, sql)
                     sql = String.Empty
+                    Try
                     If .RecordCount = 0 Then
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo_Compra, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
@@ -238,7 +245,9 @@ Partial Public Class frm_Materiais_SubGrupo
                         lbl_Centro_Custo_Compra.Text = .Fields("DS_CENTRO_CUSTO").Value
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo_Compra, "", ErrorIconAlignment.MiddleLeft)
                     End If
-                    .Close()
+                    Finally
+                        If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
+                    End Try
                 End With
                 rs = Nothing
             End If
@@ -303,6 +312,7 @@ Partial Public Class frm_Materiais_SubGrupo
                     sql = "SELECT DS_GRADE FROM DBO.TBL_GRADE_TRIBUTARIA WHERE CD_GRADE = " & txt_Grade_Tributaria.Text
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rs, sql)
                     sql = String.Empty
+                    Try
                     If .RecordCount = 0 Then
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Grade_Tributaria, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
@@ -310,7 +320,9 @@ Partial Public Class frm_Materiais_SubGrupo
                         lbl_Grade_Tributaria.Text = .Fields("DS_GRADE").Value
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Grade_Tributaria, "", ErrorIconAlignment.MiddleLeft)
                     End If
-                    .Close()
+                    Finally
+                        If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
+                    End Try
                 End With
                 rs = Nothing
             End If
@@ -371,6 +383,7 @@ Partial Public Class frm_Materiais_SubGrupo
                     sql = "SELECT DS_CENTRO_CUSTO FROM DBO.SEL_CUSTOS_CENTRO_CUSTOS WHERE CD_CENTRO_CUSTO = " & txt_Centro_Custo_Pis_Retido.Text & " AND CD_EMPRESA = " & Codigo_Empresa & " AND X_ATIVO = 1"
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rs, sql)
                     sql = String.Empty
+                    Try
                     If .RecordCount = 0 Then
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo_Pis_Retido, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
@@ -378,7 +391,9 @@ Partial Public Class frm_Materiais_SubGrupo
                         lbl_Centro_Custo_Pis_Retido.Text = .Fields("DS_CENTRO_CUSTO").Value
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo_Pis_Retido, "", ErrorIconAlignment.MiddleLeft)
                     End If
-                    .Close()
+                    Finally
+                        If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
+                    End Try
                 End With
                 rs = Nothing
             End If
