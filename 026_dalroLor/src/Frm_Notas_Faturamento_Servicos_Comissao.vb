@@ -659,7 +659,7 @@ Public Class frm_Notas_Faturamento_Servicos_Comissao
 
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
-                Sql = "SELECT * FROM DBO.TBL_NOTAS_FATURAMENTO_SERVICOS_COMISSOES WHERE (CD_LANCAMENTO = " & Codigo_Sql(ed_Lancamento.Text) & ")"
+                Sql = "SELECT * FROM DBO.TBL_NOTAS_FATURAMENTO_SERVICOS_COMISSOES WHERE (CD_LANCAMENTO = " & Codigo_Sql(ed_Lancamento.Text) & ") ORDER BY CD_ITEM"
 
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbItem, Sql)
 

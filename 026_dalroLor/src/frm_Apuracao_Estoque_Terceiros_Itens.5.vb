@@ -269,12 +269,11 @@ Partial Public Class frm_Apuracao_Estoque_Terceiros_Itens
 
                 SqlPesq = "SELECT * " &
                             "FROM DBO.TBL_MATERIAIS_APURACAO_ESTOQUE_TERCEIROS_ITENS " &
-                           "WHERE (CD_LANCAMENTO = " & CLng(Me.ed_Lancamento.Text) & ")"
+                           "WHERE (CD_LANCAMENTO = " & CLng(Me.ed_Lancamento.Text) & ") ORDER BY CD_ITEM"
                 Call Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, oRs, SqlPesq)
                 SqlPesq = ""
                 If .RecordCount > 0 Then
-                    ' Items become 1, 2, 3... in the order the rows come back, since the query
-                    ' sets no ordering.
+                    ' Items become 1, 2, 3... in item order.
                     Dim CdItem As Integer = 1
 
                     .MoveFirst()

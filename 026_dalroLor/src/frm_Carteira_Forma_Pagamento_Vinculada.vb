@@ -571,7 +571,7 @@ Public Class frm_Carteira_Forma_Pagamento_Vinculada
                 .CursorLocation = CursorLocationEnum.adUseClient
 
                 Dim Codigo_Carteira As String = Formata_Codigo(ed_Carteira.Text)
-                Select_Base = "SELECT * FROM DBO.TBL_FINANCEIRO_CARTEIRA_FORMAS_PAGAMENTO_VINCULADA WHERE (CD_CARTEIRA = " & Codigo_Carteira & ")"
+                Select_Base = "SELECT * FROM DBO.TBL_FINANCEIRO_CARTEIRA_FORMAS_PAGAMENTO_VINCULADA WHERE (CD_CARTEIRA = " & Codigo_Carteira & ") ORDER BY CD_ITEM"
                 Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Name, 0, Tb_Auxiliar_Base, Select_Base)
                 Select_Base = String.Empty
 

@@ -623,7 +623,7 @@ Public Class frm_Clientes_Vendedores
 
                 ' Renumbering covers every vendor row of this customer. It runs after the delete,
                 ' so the deleted row is no longer in the set.
-                SQL_Temp = "SELECT * FROM DBO.SEL_ENTIDADES_VENDEDORES WHERE (CD_ENTIDADE = " & Codigo_Cliente & ")"
+                SQL_Temp = "SELECT * FROM DBO.SEL_ENTIDADES_VENDEDORES WHERE (CD_ENTIDADE = " & Codigo_Cliente & ") ORDER BY CD_ITEM"
                 Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, 0, Bd_RecordTemp, SQL_Temp)
                 SQL_Temp = String.Empty
 

@@ -27,7 +27,7 @@ Partial Public Class frm_Compras_Cotacao_Itens
             End With
 
             strSql = "SELECT * FROM DBO.TBL_COMPRAS_COTACAO_ITENS " & _
-                     "WHERE (CD_COTACAO = " + CStr(Cotacao) + ")"
+                     "WHERE (CD_COTACAO = " + CStr(Cotacao) + ") ORDER BY CD_ITEM"
 
             'Parametros: Nome do formulário, Load=0 Command=1, RecordSet, comando SQL, enviar mensagem =false
             Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, rst, strSql)

@@ -14,7 +14,7 @@ Partial Public Class frm_Compras_Ordem_Compra_Itens
                 .ActiveConnection = CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
 
-                Sql = "SELECT * FROM DBO.TBL_COMPRAS_ORDEM_COMPRA_ITENS WHERE (CD_ORDEM_COMPRA = " & Val(ed_Ordem_Compra.Text) & ")"
+                Sql = "SELECT * FROM DBO.TBL_COMPRAS_ORDEM_COMPRA_ITENS WHERE (CD_ORDEM_COMPRA = " & Val(ed_Ordem_Compra.Text) & ") ORDER BY CD_ITEM"
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, rcItens, Sql)
                 Sql = String.Empty
 

@@ -163,7 +163,7 @@ Partial Public Class frm_Compras_Solicitacao_Itens
         .CursorLocation = 3
       End With
 
-      vSql = "SELECT * FROM DBO.TBL_COMPRAS_SOLICITACAO_ITENS WHERE (CD_SOLICITACAO = " & CLng(ed_Solicitacao.Text) & ")"
+      vSql = "SELECT * FROM DBO.TBL_COMPRAS_SOLICITACAO_ITENS WHERE (CD_SOLICITACAO = " & CLng(ed_Solicitacao.Text) & ") ORDER BY CD_ITEM"
       Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbItem, vSql)
       vSql = String.Empty
 

@@ -13,7 +13,7 @@ Partial Public Class frm_Compras_Solicitacao_Transferencias
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = 3 'ADODB.CursorLocationEnum.adUseClient
 
-                Sql = "SELECT * FROM DBO.TBL_COMPRAS_SOLICITACAO_ITENS WHERE (CD_SOLICITACAO = " & lbl_Cod.Text & ")"
+                Sql = "SELECT * FROM DBO.TBL_COMPRAS_SOLICITACAO_ITENS WHERE (CD_SOLICITACAO = " & lbl_Cod.Text & ") ORDER BY CD_ITEM"
 
                 Procedures.Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Name, 0, Tabela, Sql)
                 Sql = String.Empty

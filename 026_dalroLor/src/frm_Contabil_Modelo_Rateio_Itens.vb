@@ -642,7 +642,7 @@ O:
                 .CursorLocation = CursorLocationEnum.adUseClient
             End With
 
-            Sql = "SELECT * FROM DBO.TBL_CONTABIL_MODELO_RATEIO_ITENS " & "WHERE (CD_MODELO = " & Val(ed_ModeloRateio.Text) & ")"
+            Sql = "SELECT * FROM DBO.TBL_CONTABIL_MODELO_RATEIO_ITENS " & "WHERE (CD_MODELO = " & Val(ed_ModeloRateio.Text) & ") ORDER BY CD_ITEM"
             Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbItens_Relacao, Sql)
 
             Sql = String.Empty

@@ -607,7 +607,7 @@ Public Class frm_Contratos_Gestao_Equipamentos
                 .CursorLocation = CursorLocationEnum.adUseClient
             End With
 
-            Dim Consulta_Sql As String = "SELECT * FROM DBO.TBL_CONTRATOS_GESTAO_EQUIPAMENTOS WHERE (CD_CONTRATO = " & Val(ed_Contrato.Text) & ")"
+            Dim Consulta_Sql As String = "SELECT * FROM DBO.TBL_CONTRATOS_GESTAO_EQUIPAMENTOS WHERE (CD_CONTRATO = " & Val(ed_Contrato.Text) & ") ORDER BY CD_ITEM"
             Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbItens, Consulta_Sql)
             Consulta_Sql = String.Empty
             If TbItens.RecordCount > 0 Then

@@ -647,7 +647,7 @@ Public Class frm_Contratos_Gestao_Termos_Aditivos
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
                 Sql = "SELECT * FROM DBO.TBL_CONTRATOS_GESTAO_TERMOS_ADITIVOS " & _
-                        "WHERE (CD_CONTRATO = " & Val(ed_Contrato.Text) & ")"
+                        "WHERE (CD_CONTRATO = " & Val(ed_Contrato.Text) & ") ORDER BY CD_ITEM"
                 Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name.ToString, Name, 0, Tb_Cadastro, Sql)
                 Sql = String.Empty
 

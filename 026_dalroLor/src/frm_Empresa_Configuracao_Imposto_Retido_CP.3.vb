@@ -387,7 +387,7 @@ Partial Public Class frm_Empresa_Configuracao_Imposto_Retido_CP
                 ' 3 is a client-side cursor, so RecordCount holds the real row count.
                 .CursorLocation = 3
 
-                SQL = "SELECT * FROM DBO.TBL_EMPRESAS_CONFIGURACAO_IMPOSTOS_RETIDOS_GERAR_CP WHERE (CD_EMPRESA = " & CLng(ed_Empresa.Text) & ")"
+                SQL = "SELECT * FROM DBO.TBL_EMPRESAS_CONFIGURACAO_IMPOSTOS_RETIDOS_GERAR_CP WHERE (CD_EMPRESA = " & CLng(ed_Empresa.Text) & ") ORDER BY CD_ITEM"
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, tbl, SQL)
 
                 SQL = String.Empty

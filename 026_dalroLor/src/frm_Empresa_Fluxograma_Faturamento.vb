@@ -642,7 +642,7 @@ Public Class frm_Empresa_Fluxograma_Faturamento
 
                 Dim Cd_Empresa As Long = Valor_Numerico(ed_Empresa.Text)
 
-                Query = "SELECT * FROM DBO.TBL_EMPRESAS_FLUXOGRAMA_FATURAMENTO WHERE (CD_EMPRESA = " & Cd_Empresa & ")"
+                Query = "SELECT * FROM DBO.TBL_EMPRESAS_FLUXOGRAMA_FATURAMENTO WHERE (CD_EMPRESA = " & Cd_Empresa & ") ORDER BY CD_ITEM"
 
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbAuxiliar, Query)
 

@@ -547,7 +547,7 @@ Pula_DaqUi:
                 .CursorLocation = 3
             End With
 
-            Dim sSql = "SELECT * FROM DBO.TBL_EMPRESAS_FLUXOGRAMA_SITUACOES WHERE (CD_EMPRESA = " & Val(ed_Empresa.Text) & ")"
+            Dim sSql = "SELECT * FROM DBO.TBL_EMPRESAS_FLUXOGRAMA_SITUACOES WHERE (CD_EMPRESA = " & Val(ed_Empresa.Text) & ") ORDER BY CD_ITEM"
             Call Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbTemp, sSql)
             sSql = String.Empty
 

@@ -480,7 +480,7 @@ Public Class frm_Entidades_Carteiras_Autorizada
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = 3
                 Dim Cd_Entidade As String = Codigo_Numerico(ed_Entidade.Text)
-                X_SQL = "SELECT * FROM DBO.TBL_ENTIDADES_CARTEIRA_AUTORIZADAS WHERE (CD_ENTIDADE = " & Cd_Entidade & ")"
+                X_SQL = "SELECT * FROM DBO.TBL_ENTIDADES_CARTEIRA_AUTORIZADAS WHERE (CD_ENTIDADE = " & Cd_Entidade & ") ORDER BY CD_ITEM"
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Name, 0, Rst, X_SQL)
                 X_SQL = String.Empty
                 If .RecordCount > 0 Then

@@ -534,7 +534,7 @@ Public Class frm_Entidades_Centro_Custos
             With TbCarteiras
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
-                Consulta_Sql_Server = "SELECT * FROM DBO.TBL_ENTIDADES_CENTRO_CUSTOS WHERE (CD_ENTIDADE = " & Codigo_Sql(ed_Entidade.Text) & ")"
+                Consulta_Sql_Server = "SELECT * FROM DBO.TBL_ENTIDADES_CENTRO_CUSTOS WHERE (CD_ENTIDADE = " & Codigo_Sql(ed_Entidade.Text) & ") ORDER BY CD_ITEM"
                 Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, TbCarteiras, Consulta_Sql_Server)
                 Consulta_Sql_Server = String.Empty
                 If .RecordCount > 0 Then

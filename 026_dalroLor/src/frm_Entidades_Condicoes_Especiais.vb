@@ -662,7 +662,7 @@ Public Class frm_Entidades_Condicoes_Especiais
             TbSids.ActiveConnection = ConexaoBd.CnBanco
             TbSids.CursorLocation = CursorLocationEnum.adUseClient
 
-            Dim Tabela_SQL As String = "SELECT * FROM DBO.TBL_ENTIDADES_CONDICOES_ESPECIAIS WHERE (CD_ENTIDADE = " & CLng(ed_Entidade.Text) & ")"
+            Dim Tabela_SQL As String = "SELECT * FROM DBO.TBL_ENTIDADES_CONDICOES_ESPECIAIS WHERE (CD_ENTIDADE = " & CLng(ed_Entidade.Text) & ") ORDER BY CD_ITEM"
 
             Abrir_RecordSet(MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbSids, Tabela_SQL)
             Tabela_SQL = String.Empty

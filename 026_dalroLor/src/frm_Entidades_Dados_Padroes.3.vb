@@ -290,7 +290,7 @@ Partial Public Class frm_Entidades_Dados_Padroes
 
                 Dim Consulta_Sql As String
                 Dim Cd_Entidade As Long = CLng(ed_Entidade.Text)
-                Consulta_Sql = "SELECT * FROM DBO.TBL_ENTIDADES_DADOS_PADROES WHERE (CD_ENTIDADE = " & Cd_Entidade & ")"
+                Consulta_Sql = "SELECT * FROM DBO.TBL_ENTIDADES_DADOS_PADROES WHERE (CD_ENTIDADE = " & Cd_Entidade & ") ORDER BY CD_ITEM"
                 Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, rs, Consulta_Sql)
                 Consulta_Sql = String.Empty
 

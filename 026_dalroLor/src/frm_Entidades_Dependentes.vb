@@ -625,7 +625,7 @@ Public Class frm_Entidades_Dependentes
             With TbItem
                 .ActiveConnection = CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
-                Dim Sql As String = "SELECT * FROM DBO.TBL_ENTIDADES_DEPENDENTES WHERE (CD_ENTIDADE = " & Val(ed_Entidade.Text) & ")"
+                Dim Sql As String = "SELECT * FROM DBO.TBL_ENTIDADES_DEPENDENTES WHERE (CD_ENTIDADE = " & Val(ed_Entidade.Text) & ") ORDER BY CD_ITEM"
                 Abrir_RecordSet(MethodBase.GetCurrentMethod.Name, Me.Name, 0, TbItem, Sql)
                 Sql = String.Empty
 

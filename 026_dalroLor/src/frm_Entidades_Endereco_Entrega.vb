@@ -595,7 +595,7 @@ Public Class frm_Entidades_Endereco_Entrega
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = 3
 
-                Sql = "SELECT * FROM DBO.TBL_ENTIDADES_ENDERECO_ENTREGA WHERE (CD_ENTIDADE = " & CLng(Val(ed_Entidade.Text)) & ")"
+                Sql = "SELECT * FROM DBO.TBL_ENTIDADES_ENDERECO_ENTREGA WHERE (CD_ENTIDADE = " & CLng(Val(ed_Entidade.Text)) & ") ORDER BY CD_ITEM"
 
                 Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, RS, Sql)
 

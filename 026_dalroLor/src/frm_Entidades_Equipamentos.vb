@@ -633,7 +633,7 @@ Public Class frm_Entidades_Equipamentos
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
                 Dim WX_Entidade As Long = Codigo_Numerico(ed_Entidade.Text)
-                Sql = "SELECT * FROM DBO.TBL_ENTIDADES_EQUIPAMENTOS WHERE (CD_ENTIDADE = " & WX_Entidade & ")"
+                Sql = "SELECT * FROM DBO.TBL_ENTIDADES_EQUIPAMENTOS WHERE (CD_ENTIDADE = " & WX_Entidade & ") ORDER BY CD_ITEM"
 
                 ' The client-side cursor holds a static copy, so the UPDATEs issued in the loop do
                 ' not change the rows being walked.

@@ -606,7 +606,7 @@ Sair:       st_Status.Text = "Pronto."
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
-                Cmd = "SELECT * FROM DBO.TBL_ENTIDADES_FILIAIS_PERMITIDAS WHERE (CD_ENTIDADE = " & Valor_Numerico(ed_Entidade.Text) & ")"
+                Cmd = "SELECT * FROM DBO.TBL_ENTIDADES_FILIAIS_PERMITIDAS WHERE (CD_ENTIDADE = " & Valor_Numerico(ed_Entidade.Text) & ") ORDER BY CD_ITEM"
                 Call Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Tb_Itens, Cmd)
                 Cmd = String.Empty
 

@@ -426,7 +426,7 @@ Public Class frm_Entidades_Forma_Pagamento_Autorizada
             With TbTmp
                 .ActiveConnection = CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
-                Sqlstr = "SELECT * FROM DBO.TBL_ENTIDADES_FORMA_PAGAMENTO_AUTORIZADAS WHERE (CD_ENTIDADE = " & Val(ed_Entidade.Text) & ")"
+                Sqlstr = "SELECT * FROM DBO.TBL_ENTIDADES_FORMA_PAGAMENTO_AUTORIZADAS WHERE (CD_ENTIDADE = " & Val(ed_Entidade.Text) & ") ORDER BY CD_ITEM"
                 Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, TbTmp, Sqlstr)
                 Sqlstr = String.Empty
                 If .RecordCount > 0 Then

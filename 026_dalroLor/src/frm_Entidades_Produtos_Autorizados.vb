@@ -691,7 +691,7 @@ Public Class frm_Entidades_Produtos_Autorizados
                 .CursorLocation = CursorLocationEnum.adUseClient
             End With
 
-            Ssql = "SELECT * FROM DBO.TBL_ENTIDADES_PRODUTOS_AUTORIZADOS WHERE (CD_ENTIDADE = " & Val(Me.ed_Entidade.Text) & ")"
+            Ssql = "SELECT * FROM DBO.TBL_ENTIDADES_PRODUTOS_AUTORIZADOS WHERE (CD_ENTIDADE = " & Val(Me.ed_Entidade.Text) & ") ORDER BY CD_ITEM"
             Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbAux, Ssql)
 
             Ssql = String.Empty

@@ -777,7 +777,7 @@ Public Class frm_Entidades_Produtos_Policia_Federal
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
-                Str_Sql = "SELECT * FROM DBO.TBL_ENTIDADES_PRODUTOS_POLICIA_FEDERAL WHERE (CD_ENTIDADE = " & CLng(Me.ed_Entidade.Text) & ")"
+                Str_Sql = "SELECT * FROM DBO.TBL_ENTIDADES_PRODUTOS_POLICIA_FEDERAL WHERE (CD_ENTIDADE = " & CLng(Me.ed_Entidade.Text) & ") ORDER BY CD_ITEM"
 
                 Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Name, 0, Tb_Itens, Str_Sql)
                 Str_Sql = String.Empty

@@ -747,7 +747,7 @@ Public Class frm_Entidades_Servicos_Autorizados
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
             End With
 
-            SQL = "SELECT * FROM DBO.TBL_ENTIDADES_SERVICOS_AUTORIZADOS WHERE (CD_ENTIDADE = " & Val(ed_Entidade.Text) & ")"
+            SQL = "SELECT * FROM DBO.TBL_ENTIDADES_SERVICOS_AUTORIZADOS WHERE (CD_ENTIDADE = " & Val(ed_Entidade.Text) & ") ORDER BY CD_ITEM"
 
             Call Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, TbItem_Item, SQL)
             SQL = String.Empty

@@ -611,7 +611,7 @@ Public Class frm_Entidades_Tabela_Frete_Vinculadas
                 .ActiveConnection = CnBanco
                 .CursorLocation = 3
 
-                Sql = "SELECT * FROM DBO.TBL_ENTIDADES_TABELA_FRETE_VINCULADAS WHERE (CD_ENTIDADE = " & ed_Entidade.Text & ")"
+                Sql = "SELECT * FROM DBO.TBL_ENTIDADES_TABELA_FRETE_VINCULADAS WHERE (CD_ENTIDADE = " & ed_Entidade.Text & ") ORDER BY CD_ITEM"
                 Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, TbRecordSet, Sql)
                 Sql = Nothing
 

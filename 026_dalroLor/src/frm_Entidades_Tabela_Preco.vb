@@ -541,7 +541,7 @@ Public Class frm_Entidades_Tabela_Preco
             With TbAuxiliar
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
-                SQL = "SELECT * FROM DBO.TBL_ENTIDADES_TABELA_PRECOS WHERE (CD_ENTIDADE = " & Codigo_Numerico(ed_Entidade.Text) & ")"
+                SQL = "SELECT * FROM DBO.TBL_ENTIDADES_TABELA_PRECOS WHERE (CD_ENTIDADE = " & Codigo_Numerico(ed_Entidade.Text) & ") ORDER BY CD_ITEM"
                 Procedures.Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, TbAuxiliar, SQL)
                 SQL = String.Empty
                 If .RecordCount > 0 Then

@@ -660,7 +660,7 @@ Public Class frm_Filial_Substituto_Tributario
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
 
-                Sql = "SELECT * FROM DBO.TBL_EMPRESAS_FILIAIS_SUBSTITUTO_TRIBUTARIO WHERE (CD_FILIAL = " & Val(ed_Filial.Text) & ")"
+                Sql = "SELECT * FROM DBO.TBL_EMPRESAS_FILIAIS_SUBSTITUTO_TRIBUTARIO WHERE (CD_FILIAL = " & Val(ed_Filial.Text) & ") ORDER BY CD_ITEM"
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Name, 0, TbTemp, Sql)
 
                 Sql = String.Empty

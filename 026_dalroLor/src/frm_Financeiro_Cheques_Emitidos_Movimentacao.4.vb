@@ -474,7 +474,7 @@ Partial Public Class frm_Financeiro_Cheques_Emitidos_Movimentacao
                 .ActiveConnection = CnBanco
                 .CursorLocation = adUseClient
 
-                Sql = "SELECT * FROM DBO.TBL_FINANCEIRO_CHEQUES_EMITIDOS_MOVIMENTACAO WHERE (CD_LANCAMENTO = " & Val(ed_Lancamento.Text) & ")"
+                Sql = "SELECT * FROM DBO.TBL_FINANCEIRO_CHEQUES_EMITIDOS_MOVIMENTACAO WHERE (CD_LANCAMENTO = " & Val(ed_Lancamento.Text) & ") ORDER BY CD_ITEM"
 
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, , Rst, Sql)
 

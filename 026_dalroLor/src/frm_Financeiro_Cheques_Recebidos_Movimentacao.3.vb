@@ -484,7 +484,7 @@ Partial Public Class frm_Financeiro_Cheques_Recebidos_Movimentacao
                 .ActiveConnection = CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
 
-                Sql = "SELECT * FROM DBO.TBL_FINANCEIRO_CHEQUES_RECEBIDOS_MOVIMENTACAO WHERE (CD_LANCAMENTO = " & CLng(ed_Lancamento.Text) & ")"
+                Sql = "SELECT * FROM DBO.TBL_FINANCEIRO_CHEQUES_RECEBIDOS_MOVIMENTACAO WHERE (CD_LANCAMENTO = " & CLng(ed_Lancamento.Text) & ") ORDER BY CD_ITEM"
                 Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, RsAtualiza, Sql)
                 Sql = String.Empty
 

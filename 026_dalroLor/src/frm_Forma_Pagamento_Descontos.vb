@@ -628,7 +628,7 @@ Public Class frm_Forma_Pagamento_Descontos
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
             End With
 
-            SQL = "SELECT * FROM DBO.TBL_FINANCEIRO_FORMAS_PAGAMENTO_DESCONTOS WHERE (CD_FORMA_PAGAMENTO = " & CLng(Val(ed_Forma_Pagamento.Text)) & ")"
+            SQL = "SELECT * FROM DBO.TBL_FINANCEIRO_FORMAS_PAGAMENTO_DESCONTOS WHERE (CD_FORMA_PAGAMENTO = " & CLng(Val(ed_Forma_Pagamento.Text)) & ") ORDER BY CD_ITEM"
 
             Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, 0, TbRateio, SQL)
 

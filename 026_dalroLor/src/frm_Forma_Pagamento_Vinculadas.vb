@@ -661,7 +661,7 @@ Public Class frm_Forma_Pagamento_Vinculadas
                 .CursorLocation = CursorLocationEnum.adUseClient
             End With
 
-            Sequencia = "SELECT * FROM DBO.TBL_FINANCEIRO_FORMAS_PAGAMENTO_VINCULADA WHERE (CD_FORMA_PAGAMENTO = " & CLng(ed_Entidade.Text) & ")"
+            Sequencia = "SELECT * FROM DBO.TBL_FINANCEIRO_FORMAS_PAGAMENTO_VINCULADA WHERE (CD_FORMA_PAGAMENTO = " & CLng(ed_Entidade.Text) & ") ORDER BY CD_ITEM"
             Procedures.Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Name, 0, Cm_Itens_Existentes, Sequencia)
             Sequencia = String.Empty
 

@@ -66,7 +66,7 @@ Partial Public Class frm_Fracionamento_Entrada
 
                 ' CLng makes non-numeric text in ed_Entrada throw before any SQL runs, and the
                 ' error goes to Trata_Erros.
-                Consulta_SQL = "SELECT * FROM DBO.TBL_FRACIONAMENTO_PRODUCAO_ENTRADA WHERE (CD_FRACIONAMENTO = " & CLng(ed_Entrada.Text) & ")"
+                Consulta_SQL = "SELECT * FROM DBO.TBL_FRACIONAMENTO_PRODUCAO_ENTRADA WHERE (CD_FRACIONAMENTO = " & CLng(ed_Entrada.Text) & ") ORDER BY CD_ITEM"
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbSelecao, Consulta_SQL)
                 Consulta_SQL = String.Empty
 

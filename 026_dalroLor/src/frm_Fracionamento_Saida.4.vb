@@ -23,7 +23,7 @@ Partial Public Class frm_Fracionamento_Saida
 
                 SQL = "SELECT * " &
                       "FROM DBO.TBL_FRACIONAMENTO_PRODUCAO_SAIDA " &
-                      "WHERE (CD_FRACIONAMENTO = " & Cd_Fracionamento & ")"
+                      "WHERE (CD_FRACIONAMENTO = " & Cd_Fracionamento & ") ORDER BY CD_ITEM"
 
                 Abrir_RecordSet(MethodBase.GetCurrentMethod.Name, Me.Name, 0, RdoAux, SQL)
 

@@ -571,7 +571,7 @@ Public Class frm_Materiais_Ordem_Producao_Tabela_Producao_Itens_Produzidos
             With TbItem
                 .ActiveConnection = CnBanco
                 .CursorLocation = 3
-                Consulta = "SELECT * FROM DBO.TBL_MATERIAIS_TABELA_ORDEM_PRODUCAO_PRODUTO_PRODUZIDO_ITENS WHERE (CD_TABELA = " & Cd_Tabela & ")"
+                Consulta = "SELECT * FROM DBO.TBL_MATERIAIS_TABELA_ORDEM_PRODUCAO_PRODUTO_PRODUZIDO_ITENS WHERE (CD_TABELA = " & Cd_Tabela & ") ORDER BY CD_ITEM"
                 Call Abrir_RecordSet(Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, TbItem, Consulta)
                 Consulta = String.Empty
 

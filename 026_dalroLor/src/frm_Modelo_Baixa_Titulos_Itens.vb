@@ -729,7 +729,7 @@ Public Class frm_Modelo_Baixa_Titulos_Itens
             With Tb_Atualiza
                 .ActiveConnection = CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
-                SqlPesq = "SELECT * FROM DBO.TBL_FINANCEIRO_MODELO_BAIXA_TITULO_ITENS WHERE (CD_MODELO = " + Codigo_Modelo_Baixa() + ")"
+                SqlPesq = "SELECT * FROM DBO.TBL_FINANCEIRO_MODELO_BAIXA_TITULO_ITENS WHERE (CD_MODELO = " + Codigo_Modelo_Baixa() + ") ORDER BY CD_ITEM"
                 Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, Tb_Atualiza, SqlPesq)
                 SqlPesq = String.Empty
                 If .RecordCount > 0 Then

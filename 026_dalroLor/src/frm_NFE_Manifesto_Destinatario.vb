@@ -574,7 +574,7 @@ Public Class frm_NFE_Manifesto_Destinatario
             With Tb
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
-                Dim strSQL As String = "SELECT * FROM DBO.TBL_NFE_MANIFESTO_DESTINATARIO WHERE (NR_CHAVE_NFE = '" & Replace(Nr_Chave, "'", "''") & "')"
+                Dim strSQL As String = "SELECT * FROM DBO.TBL_NFE_MANIFESTO_DESTINATARIO WHERE (NR_CHAVE_NFE = '" & Replace(Nr_Chave, "'", "''") & "') ORDER BY CD_ITEM"
                 Procedures.Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod().Name.ToString(), Me.Name, 0, Tb, strSQL)
                 strSQL = String.Empty
                 If .RecordCount > 0 Then

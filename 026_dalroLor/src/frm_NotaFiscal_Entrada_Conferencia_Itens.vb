@@ -571,7 +571,7 @@ Public Class frm_NotaFiscal_Entrada_Conferencia_Itens
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
 
-                ComandoBdSQL = "SELECT * FROM DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA_CONFERENCIA_ITENS WHERE (CD_CONFERENCIA = " & ed_Solicitacao.Text & ")"
+                ComandoBdSQL = "SELECT * FROM DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA_CONFERENCIA_ITENS WHERE (CD_CONFERENCIA = " & ed_Solicitacao.Text & ") ORDER BY CD_ITEM"
 
                 Abrir_RecordSet(MethodInfo.GetCurrentMethod.Name, Me.Name, 0, TbAuxItem, ComandoBdSQL)
                 ComandoBdSQL = String.Empty

@@ -505,7 +505,7 @@ Public Class frm_NotaFiscal_Entrada_Conferencia_Itens_Manutencao
 
         Sql = "SELECT * " +
                 "FROM DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA_CONFERENCIA_ITENS " +
-                "WHERE (CD_CONFERENCIA = " + ed_Solicitacao.Text + ")"
+                "WHERE (CD_CONFERENCIA = " + ed_Solicitacao.Text + ") ORDER BY CD_ITEM"
 
         Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Tb_Aux, Sql)
         Sql = String.Empty

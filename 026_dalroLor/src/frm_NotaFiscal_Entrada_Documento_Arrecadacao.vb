@@ -681,7 +681,7 @@ Public Class frm_NotaFiscal_Entrada_Documento_Arrecadacao
                 .ActiveConnection = CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
 
-                Cmd_Select = "SELECT * FROM DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA_DOCUMENTO_ARRECADACAO WHERE (CD_ENTRADA = " & Val(ed_Entrada.Text) & ")"
+                Cmd_Select = "SELECT * FROM DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA_DOCUMENTO_ARRECADACAO WHERE (CD_ENTRADA = " & Val(ed_Entrada.Text) & ") ORDER BY CD_ITEM"
 
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, TbItens, Cmd_Select)
                 Cmd_Select = System.String.Empty

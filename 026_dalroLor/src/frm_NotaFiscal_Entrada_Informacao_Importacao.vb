@@ -557,7 +557,7 @@ Public Class frm_NotaFiscal_Entrada_Informacao_Importacao
             With Tb
                 .ActiveConnection = ConexaoBD.CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
-                Cmd = "SELECT * FROM DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA_INFORMACOES_IMPORTACAO WHERE (CD_ENTRADA = " & Val(ed_Nota.Text) & ")"
+                Cmd = "SELECT * FROM DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA_INFORMACOES_IMPORTACAO WHERE (CD_ENTRADA = " & Val(ed_Nota.Text) & ") ORDER BY CD_ITEM"
                 Call Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod.Name, Name, 0, Tb, Cmd)
                 Cmd = String.Empty
                 If .RecordCount > 0 Then

@@ -496,7 +496,7 @@ Public Class frm_NotaFiscal_Entrada_Itens_Numero_Serie
             With TbCodigo
                 .ActiveConnection = CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
-                BuscaSQLCodigo = "SELECT * FROM DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA_ITENS_NUMEROS_SERIE WHERE (CD_ENTRADA = " & CLng(Me.ed_Entrada.Text) & ") AND (CD_ITEM = " & CLng(frm_NotaFiscal_Entrada_Itens.ed_Item.Text) & ")"
+                BuscaSQLCodigo = "SELECT * FROM DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA_ITENS_NUMEROS_SERIE WHERE (CD_ENTRADA = " & CLng(Me.ed_Entrada.Text) & ") AND (CD_ITEM = " & CLng(frm_NotaFiscal_Entrada_Itens.ed_Item.Text) & ") ORDER BY CD_ID"
                 'Seleciono Dados Cadastrados.
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, TbCodigo, BuscaSQLCodigo)
                 'Zera String de Sql

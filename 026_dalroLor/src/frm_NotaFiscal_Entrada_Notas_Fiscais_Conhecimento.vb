@@ -624,7 +624,7 @@ Public Class frm_NotaFiscal_Entrada_Notas_Fiscais_Conhecimento
                 .ActiveConnection = CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
 
-                SQL = "SELECT * FROM DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA_NF_CONHECIMENTO WHERE (CD_ENTRADA = " & Val(ed_Entrada.Text) & ")"
+                SQL = "SELECT * FROM DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA_NF_CONHECIMENTO WHERE (CD_ENTRADA = " & Val(ed_Entrada.Text) & ") ORDER BY CD_ITEM"
                 Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, TbTempA, SQL)
                 SQL = String.Empty
 

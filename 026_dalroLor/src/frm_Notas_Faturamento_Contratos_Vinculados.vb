@@ -456,7 +456,7 @@ Public Class frm_Notas_Faturamento_Contratos_Vinculados
                 .CursorLocation = 3
             End With
             Dim Lancamento As Long = Valor_Codigo(ed_Lancamento.Text)
-            Sql = "SELECT * FROM DBO.TBL_NOTAS_FATURAMENTO_CONTRATOS_VINCULADOS WHERE (CD_LANCAMENTO = " & Lancamento & ")"
+            Sql = "SELECT * FROM DBO.TBL_NOTAS_FATURAMENTO_CONTRATOS_VINCULADOS WHERE (CD_LANCAMENTO = " & Lancamento & ") ORDER BY CD_ITEM"
             Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, TbLocal, Sql)
             Sql = String.Empty
             If TbLocal.RecordCount > 0 Then

@@ -757,7 +757,7 @@ Sair_Menu:
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
                 'BUSCA O CLIENTE PESQUISADO
-                Sql = "SELECT * FROM DBO.TBL_NOTAS_FATURAMENTO_DOCUMENTOS_ARRECADACAO WHERE (CD_LANCAMENTO = " & CLng(ed_Entrada.Text) & ")"
+                Sql = "SELECT * FROM DBO.TBL_NOTAS_FATURAMENTO_DOCUMENTOS_ARRECADACAO WHERE (CD_LANCAMENTO = " & CLng(ed_Entrada.Text) & ") ORDER BY CD_ITEM"
                 Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Name, 0, TbAux, Sql)
                 Sql = String.Empty
 

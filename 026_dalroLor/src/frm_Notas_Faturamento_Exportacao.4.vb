@@ -126,7 +126,7 @@ Partial Public Class frm_Notas_Faturamento_Exportacao
 				.CursorLocation = 3
 
 				_SQL = "SELECT * FROM DBO.TBL_NOTAS_FATURAMENTO_EXPORTACAO " +
-						"WHERE (CD_LANCAMENTO = " + CLng(Val(ed_Lancamento.Text)).ToString() + ")"
+						"WHERE (CD_LANCAMENTO = " + CLng(Val(ed_Lancamento.Text)).ToString() + ") ORDER BY CD_ITEM"
 				Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Tb_Select, _SQL)
 
 				_SQL = ""

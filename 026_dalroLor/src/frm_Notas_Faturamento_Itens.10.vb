@@ -317,7 +317,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
                 st_Status.Text = "Aguarde... Atualizando Itens."
                 Application.DoEvents()
 
-                Cmd = "SELECT * FROM DBO.TBL_NOTAS_FATURAMENTO_ITENS WHERE (CD_LANCAMENTO = " & Lancamento & ")"
+                Cmd = "SELECT * FROM DBO.TBL_NOTAS_FATURAMENTO_ITENS WHERE (CD_LANCAMENTO = " & Lancamento & ") ORDER BY CD_ITEM"
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing, rsTemp, Cmd)
 
                 Cmd = String.Empty

@@ -687,7 +687,7 @@ Public Class frm_Notas_Faturamento_Itens_Comissao
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
-                Sql = "SELECT * FROM DBO.TBL_NOTAS_FATURAMENTO_ITENS_COMISSOES WHERE (CD_LANCAMENTO = " & CLng(Me.ed_Lancamento.Text) & ")"
+                Sql = "SELECT * FROM DBO.TBL_NOTAS_FATURAMENTO_ITENS_COMISSOES WHERE (CD_LANCAMENTO = " & CLng(Me.ed_Lancamento.Text) & ") ORDER BY CD_ITEM"
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, TbAtualizacao_Iiens, Sql)
                 Sql = ""
 

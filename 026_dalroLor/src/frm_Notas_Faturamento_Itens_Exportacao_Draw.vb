@@ -714,7 +714,7 @@ Public Class frm_Notas_Faturamento_Itens_Exportacao_Draw
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
 
-                Ds_Sql = "SELECT * FROM DBO.TBL_NOTAS_FATURAMENTO_ITENS_EXPORTACAO WHERE (CD_LANCAMENTO = " & CLng(Val(ed_Lancamento.Text)) & ") AND (CD_ITEM_NF = " & lab_NrItem_Venda.Text & ")"
+                Ds_Sql = "SELECT * FROM DBO.TBL_NOTAS_FATURAMENTO_ITENS_EXPORTACAO WHERE (CD_LANCAMENTO = " & CLng(Val(ed_Lancamento.Text)) & ") AND (CD_ITEM_NF = " & lab_NrItem_Venda.Text & ") ORDER BY CD_ITEM"
                 Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, 0, Rs_Aux, Ds_Sql)
                 Ds_Sql = String.Empty
 

@@ -675,7 +675,7 @@ Public Class frm_Notas_Faturamento_Itens_Numero_Serie
                 .CursorLocation = 3
 
                 Comando_Sql = "SELECT * FROM DBO.TBL_NOTAS_FATURAMENTO_ITENS_NUMEROS_SERIE WHERE (CD_LANCAMENTO = " & CLng(ed_Lancamento.Text) &
-                         ") AND (CD_ITEM_NF = " & CLng(frm_Notas_Faturamento_Itens.ed_Item.Text) & ")"
+                         ") AND (CD_ITEM_NF = " & CLng(frm_Notas_Faturamento_Itens.ed_Item.Text) & ") ORDER BY CD_ITEM"
 
                 Call Abrir_RecordSet(Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, TbAtualiza, Comando_Sql)
 

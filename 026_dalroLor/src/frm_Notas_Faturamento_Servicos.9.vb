@@ -430,7 +430,7 @@ Partial Public Class frm_Notas_Faturamento_Servicos
 
                 sComando = "SELECT * " & _
                            "FROM DBO.TBL_NOTAS_FATURAMENTO_SERVICOS " & _
-                           "WHERE (CD_LANCAMENTO = " & CLng(Val(ed_Lancamento.Text)) & ")"
+                           "WHERE (CD_LANCAMENTO = " & CLng(Val(ed_Lancamento.Text)) & ") ORDER BY CD_ITEM"
 
                 Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst_Notas, sComando)
 

@@ -428,7 +428,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
 
                 Dim codigoLancamento As String = ValorNumerico(txt_Codigo.Text)
 
-                X_SQL = "SELECT * FROM DBO.TBL_NOTAS_FATURAMENTO_ITENS WHERE (CD_LANCAMENTO = " & codigoLancamento & ")"
+                X_SQL = "SELECT * FROM DBO.TBL_NOTAS_FATURAMENTO_ITENS WHERE (CD_LANCAMENTO = " & codigoLancamento & ") ORDER BY CD_ITEM"
 
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbItens, X_SQL)
                 X_SQL = ""

@@ -103,7 +103,7 @@ Partial Public Class frm_Orcamentos_Balcao
                 .CursorLocation = CursorLocationEnum.adUseClient
 
                 Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Recordset,
-                                     "SELECT * FROM DBO.TBL_ORCAMENTOS_ITENS WHERE (CD_ORCAMENTO = " & Val(lbl_Cod.Text) & ")")
+                                     "SELECT * FROM DBO.TBL_ORCAMENTOS_ITENS WHERE (CD_ORCAMENTO = " & Val(lbl_Cod.Text) & ") ORDER BY CD_ITEM")
 
                 If .RecordCount > 0 Then
 

@@ -284,7 +284,7 @@ Partial Public Class frm_Orcamentos_Itens
 
                 .ActiveConnection = CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
-                SQL = "SELECT * FROM DBO.TBL_ORCAMENTOS_ITENS WHERE (CD_ORCAMENTO = " & Val(ed_Orcamento.Text) & ")"
+                SQL = "SELECT * FROM DBO.TBL_ORCAMENTOS_ITENS WHERE (CD_ORCAMENTO = " & Val(ed_Orcamento.Text) & ") ORDER BY CD_ITEM"
 
                 Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Recordset, SQL)
 

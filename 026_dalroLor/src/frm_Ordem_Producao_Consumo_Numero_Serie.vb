@@ -575,7 +575,7 @@ Public Class frm_Ordem_Producao_Consumo_Numero_Serie
                 .ActiveConnection = CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
 
-                DsSQL = "SELECT * FROM DBO.TBL_ORDEM_PRODUCAO_CONSUMO_NUMEROS_SERIE WHERE (CD_ENTRADA = " & CLng(ed_Lancamento.Text) & ") AND (CD_ITEM_NF = " & CLng(frm_Ordem_Producao_Consumo.ed_Item.Text) & ")"
+                DsSQL = "SELECT * FROM DBO.TBL_ORDEM_PRODUCAO_CONSUMO_NUMEROS_SERIE WHERE (CD_ENTRADA = " & CLng(ed_Lancamento.Text) & ") AND (CD_ITEM_NF = " & CLng(frm_Ordem_Producao_Consumo.ed_Item.Text) & ") ORDER BY CD_ITEM"
                 Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, TbItens, DsSQL)
                 DsSQL = String.Empty
 

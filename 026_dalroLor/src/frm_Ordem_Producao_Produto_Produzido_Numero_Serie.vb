@@ -578,7 +578,7 @@ Public Class frm_Ordem_Producao_Produto_Produzido_Numero_Serie
 
                 Dim strEntrada As String = Codigo_Numerico(Me.ed_Lancamento.Text)
 
-                StrComando = "SELECT * FROM DBO.TBL_ORDEM_PRODUCAO_PRODUTO_PRODUZIDO_NUMEROS_SERIE WHERE (CD_ENTRADA = " + strEntrada + ") AND (CD_ITEM_NF = " + Codigo_Numerico(frm_Ordem_Producao_Produto_Produzido.ed_Item.Text) + ")"
+                StrComando = "SELECT * FROM DBO.TBL_ORDEM_PRODUCAO_PRODUTO_PRODUZIDO_NUMEROS_SERIE WHERE (CD_ENTRADA = " + strEntrada + ") AND (CD_ITEM_NF = " + Codigo_Numerico(frm_Ordem_Producao_Produto_Produzido.ed_Item.Text) + ") ORDER BY CD_ITEM"
 
                 Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, rstItens, StrComando)
 

@@ -18,7 +18,7 @@ Partial Public Class frm_Ordem_Servico_Materia_Prima
             ' CLng throws on an empty or non-numeric order number, and Trata_Erros reports the
             ' error.
             Sql = "SELECT * FROM DBO.TBL_ORDEM_SERVICO_MATERIA_PRIMA " & _
-                  "WHERE (CD_ORDEM = " & CLng(ed_Ordem.Text) & ")"
+                  "WHERE (CD_ORDEM = " & CLng(ed_Ordem.Text) & ") ORDER BY CD_ITEM"
 
             Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, 0, TbItem, Sql)
 

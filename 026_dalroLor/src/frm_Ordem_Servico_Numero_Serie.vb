@@ -439,7 +439,7 @@ Public Class frm_Ordem_Servico_Numero_Serie
             With Tb
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = 3
-                Dim Sql As String = "SELECT * FROM DBO.TBL_ORDEM_SERVICO_NUMEROS_SERIE WHERE (CD_ORDEM = " & CLng(ed_Lancamento.Text) & ") AND (CD_ITEM_ORDEM = " & CLng(frm_Ordem_Servico_Produtos.ed_Item.Text) & ")"
+                Dim Sql As String = "SELECT * FROM DBO.TBL_ORDEM_SERVICO_NUMEROS_SERIE WHERE (CD_ORDEM = " & CLng(ed_Lancamento.Text) & ") AND (CD_ITEM_ORDEM = " & CLng(frm_Ordem_Servico_Produtos.ed_Item.Text) & ") ORDER BY CD_ITEM"
                 Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, Tb, Sql)
                 Sql = String.Empty
                 If .RecordCount > 0 Then

@@ -263,7 +263,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
                 ' A client cursor makes RecordCount accurate before the loop starts.
                 .CursorLocation = CursorLocationEnum.adUseClient
 
-                Complemento_SQL = "SELECT * FROM DBO.TBL_ORDEM_SERVICO_ITENS WHERE (CD_ORDEM = " & Val(ed_Ordem.Text) & ")"
+                Complemento_SQL = "SELECT * FROM DBO.TBL_ORDEM_SERVICO_ITENS WHERE (CD_ORDEM = " & Val(ed_Ordem.Text) & ") ORDER BY CD_ITEM"
 
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst, Complemento_SQL)
                 Complemento_SQL = String.Empty
@@ -313,7 +313,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
 
-                Complemento_SQL = "SELECT * FROM DBO.TBL_AGENDA_COMPROMISSOS WHERE (CD_ORDEM_SERVICO = " & Val(ed_Ordem.Text) & ")"
+                Complemento_SQL = "SELECT * FROM DBO.TBL_AGENDA_COMPROMISSOS WHERE (CD_ORDEM_SERVICO = " & Val(ed_Ordem.Text) & ") ORDER BY CD_ITEM"
 
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst, Complemento_SQL)
                 Complemento_SQL = String.Empty

@@ -809,7 +809,7 @@ Public Class frm_Outras_Notas_Exportacao
                 .CursorLocation = CursorLocationEnum.adUseClient
 
                 Ds_SQL = "SELECT * FROM DBO.TBL_NOTAS_EMITIDAS_EXPORTACAO WHERE " & _
-                    "(CD_NOTA = " & Val(ed_Nota.Text) & ")"
+                    "(CD_NOTA = " & Val(ed_Nota.Text) & ") ORDER BY CD_ITEM"
 
                 Procedures.Abrir_RecordSet(Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, TbTempo, Ds_SQL)
 

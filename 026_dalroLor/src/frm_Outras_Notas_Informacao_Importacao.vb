@@ -642,7 +642,7 @@ Public Class frm_Outras_Notas_Informacao_Importacao
                 .ActiveConnection = CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
 
-                Dim SQL As String = "SELECT * FROM DBO.TBL_NOTAS_EMITIDAS_INFORMACOES_IMPORTACAO WHERE (CD_NOTA = " & CLng(Val(Me.ed_Nota.Text)) & ")"
+                Dim SQL As String = "SELECT * FROM DBO.TBL_NOTAS_EMITIDAS_INFORMACOES_IMPORTACAO WHERE (CD_NOTA = " & CLng(Val(Me.ed_Nota.Text)) & ") ORDER BY CD_ITEM"
                 Abrir_RecordSet(Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, 0, TB, SQL)
                 SQL = String.Empty
 

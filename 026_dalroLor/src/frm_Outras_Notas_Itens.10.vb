@@ -222,7 +222,7 @@ Partial Public Class frm_Outras_Notas_Itens
                 .CursorLocation = CursorLocationEnum.adUseClient
             End With
             Dim Cd_Nota As String = Valor_Codigo(ed_Nota.Text)
-            Dim Sql As String = "SELECT * FROM DBO.TBL_NOTAS_EMITIDAS_ITENS WHERE (CD_NOTA = " & Cd_Nota & ")"
+            Dim Sql As String = "SELECT * FROM DBO.TBL_NOTAS_EMITIDAS_ITENS WHERE (CD_NOTA = " & Cd_Nota & ") ORDER BY CD_ITEM"
             Call Abrir_RecordSet(MethodBase.GetCurrentMethod().Name, Me.Name, 0, rDados, Sql)
             Sql = String.Empty
             If rDados.RecordCount > 0 Then

@@ -611,7 +611,7 @@ Public Class frm_Outras_Notas_Itens_Numero_Serie
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
                 sql = "SELECT * FROM DBO.TBL_NOTAS_EMITIDAS_ITENS_NUMEROS_SERIE WHERE (CD_NOTA = " & CLng(ed_Lancamento.Text) &
-                      ") AND (CD_ITEM_NF = " & CLng(frm_Outras_Notas_Itens.ed_Item.Text) & ")"
+                      ") AND (CD_ITEM_NF = " & CLng(frm_Outras_Notas_Itens.ed_Item.Text) & ") ORDER BY CD_ITEM"
                 Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Tb1, sql)
                 sql = String.Empty
 

@@ -250,7 +250,7 @@ Partial Public Class frm_Outras_Notas_Servicos
                 .ActiveConnection = CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
-                mSql = "SELECT * FROM DBO.TBL_NOTAS_EMITIDAS_SERVICOS WHERE (CD_NOTA = " & Codigo_Sql(ed_Nota.Text) & ")"
+                mSql = "SELECT * FROM DBO.TBL_NOTAS_EMITIDAS_SERVICOS WHERE (CD_NOTA = " & Codigo_Sql(ed_Nota.Text) & ") ORDER BY CD_ITEM"
                 Call Procedures.Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbAux, mSql)
                 mSql = ""
 

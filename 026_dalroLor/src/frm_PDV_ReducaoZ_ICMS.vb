@@ -550,7 +550,7 @@ Public Class frm_PDV_ReducaoZ_ICMS
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
                 'Seleciona Última Linha----------------------------------------------------------------------------------------
-                Sql = "SELECT * FROM DBO.TBL_PDV_REDUCAO_Z_ALIQUOTAS_ICMS WHERE (CD_LANCAMENTO = " & Cd_Lancamento & ")"
+                Sql = "SELECT * FROM DBO.TBL_PDV_REDUCAO_Z_ALIQUOTAS_ICMS WHERE (CD_LANCAMENTO = " & Cd_Lancamento & ") ORDER BY CD_ITEM"
                 Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, TbItem, Sql)
                 Sql = String.Empty
                 '--------------------------------------------------------------------------------------------------------------

@@ -177,7 +177,7 @@ Partial Public Class frm_Pedidos_Itens
                 ' count and the CD_ITEM values read in the loop stay as they were when opened
                 ' while the UPDATEs change the table.
                 .CursorLocation = 3
-                ws_Sql_Pesquisa = "SELECT * FROM DBO.TBL_PEDIDOS_ITENS WHERE (CD_PEDIDO = " & Val(ed_Pedido.Text) & ")"
+                ws_Sql_Pesquisa = "SELECT * FROM DBO.TBL_PEDIDOS_ITENS WHERE (CD_PEDIDO = " & Val(ed_Pedido.Text) & ") ORDER BY CD_ITEM"
                 Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, rc_Pesquisa, ws_Sql_Pesquisa)
                 ws_Sql_Pesquisa = String.Empty
                 ' No items means there is nothing to renumber.

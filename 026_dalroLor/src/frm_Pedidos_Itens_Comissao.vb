@@ -580,7 +580,7 @@ Partial Public Class frm_Pedidos_Itens_Comissao
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
-                Query = "SELECT * FROM DBO.TBL_PEDIDOS_ITENS_COMISSOES WHERE (CD_PEDIDO = " & Val(ed_Lancamento.Text) & ")"
+                Query = "SELECT * FROM DBO.TBL_PEDIDOS_ITENS_COMISSOES WHERE (CD_PEDIDO = " & Val(ed_Lancamento.Text) & ") ORDER BY CD_ITEM"
 
                 Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, Tb1, Query)
                 Query = String.Empty

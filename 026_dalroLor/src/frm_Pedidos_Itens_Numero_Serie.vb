@@ -683,7 +683,7 @@ Public Class frm_Pedidos_Itens_Numero_Serie
                 .CursorLocation = CursorLocationEnum.adUseClient
 
                 ' SÉRIES DO ITEM DO PEDIDO.
-                Sql = "SELECT * FROM DBO.TBL_PEDIDOS_ITENS_NUMEROS_SERIE WHERE (CD_PEDIDO = " & CLng(ed_Lancamento.Text) & ") AND (CD_ITEM_PEDIDO = " & CLng(frm_Pedidos_Itens.ed_Item.Text) & ")"
+                Sql = "SELECT * FROM DBO.TBL_PEDIDOS_ITENS_NUMEROS_SERIE WHERE (CD_PEDIDO = " & CLng(ed_Lancamento.Text) & ") AND (CD_ITEM_PEDIDO = " & CLng(frm_Pedidos_Itens.ed_Item.Text) & ") ORDER BY CD_ITEM"
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Tabela, Sql)
                 Sql = String.Empty
 

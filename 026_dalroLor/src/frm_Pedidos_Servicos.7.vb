@@ -93,7 +93,7 @@ Partial Public Class frm_Pedidos_Servicos
                 ' 3 is the client-side cursor location, which gives RecordCount a real row count.
                 .CursorLocation = 3
 
-                Comando_SQL = "SELECT * FROM DBO.TBL_PEDIDOS_SERVICOS WHERE (CD_PEDIDO = " & Val(ed_Pedido.Text) & ")"
+                Comando_SQL = "SELECT * FROM DBO.TBL_PEDIDOS_SERVICOS WHERE (CD_PEDIDO = " & Val(ed_Pedido.Text) & ") ORDER BY CD_ITEM"
 
                 Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, Tb_Item, Comando_SQL)
 

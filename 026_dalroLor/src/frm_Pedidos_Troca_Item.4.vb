@@ -267,7 +267,7 @@ Partial Public Class frm_Pedidos_Troca_Item
                 Dim Codigo_Pedido As String = CStr(CLng(Me.txt_Codigo.Text))
 
                 SQL = "SELECT * FROM DBO.TBL_PEDIDOS_ITENS" &
-                      " WHERE (CD_PEDIDO = " & Codigo_Pedido & ")"
+                      " WHERE (CD_PEDIDO = " & Codigo_Pedido & ") ORDER BY CD_ITEM"
 
                 Call Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, Item_Pedido, SQL)
 

@@ -461,7 +461,7 @@ Partial Public Class frm_Pre_Venda_Itens
 
     ''' <summary>
     ''' Renumbers CD_ITEM from 1 upward for every row of the pre-sale, cancelled ones included, in
-    ''' the order the server returns them, since the query has no ORDER BY.
+    ''' item order.
     ''' </summary>
     Private Sub Atualiza_Item()
         Try
@@ -476,7 +476,7 @@ Partial Public Class frm_Pre_Venda_Itens
 
                 vComando = "" +
                            "SELECT * FROM DBO.TBL_PDV_PRE_VENDA_ITENS " +
-                           "WHERE (CD_PRE_VENDA = " + CStr(Val(ed_Pedido.Text)) + ")"
+                           "WHERE (CD_PRE_VENDA = " + CStr(Val(ed_Pedido.Text)) + ") ORDER BY CD_ITEM"
 
                 Abrir_RecordSet(
                     System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, TbItemVend, vComando)

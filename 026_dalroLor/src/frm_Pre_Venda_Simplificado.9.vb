@@ -264,9 +264,8 @@ Partial Public Class frm_Pre_Venda_Simplificado
     End Sub
 
     ''' <summary>
-    ''' Renumbers CD_ITEM as 1, 2, 3... in the order the rows come back. For example, items 2, 5 and
-    ''' 7 become 1, 2 and 3. The SELECT has no ORDER BY, so that order is whatever the server
-    ''' returns.
+    ''' Renumbers CD_ITEM as 1, 2, 3... in item order. For example, items 2, 5 and 7 become 1, 2
+    ''' and 3.
     ''' </summary>
     Private Sub Atualiza_Item()
         '
@@ -281,7 +280,7 @@ Partial Public Class frm_Pre_Venda_Simplificado
                 .ActiveConnection = CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient '3
 
-                SQL = "SELECT * FROM DBO.TBL_PDV_PRE_VENDA_ITENS WHERE (CD_PRE_VENDA = " & lbl_Cod.Text & ")"
+                SQL = "SELECT * FROM DBO.TBL_PDV_PRE_VENDA_ITENS WHERE (CD_PRE_VENDA = " & lbl_Cod.Text & ") ORDER BY CD_ITEM"
 
                 Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Tb_Pre_Venda_Itens, SQL)
 

@@ -789,7 +789,7 @@ Public Class frm_Requisicao_Contabilizacao
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
             End With
 
-            sSQL = "SELECT * FROM DBO.TBL_REQUISICAO_CONTABILIZACAO WHERE (CD_REQUISICAO = " & Codigo_Numerico(ed_Requisicao.Text) & ")"
+            sSQL = "SELECT * FROM DBO.TBL_REQUISICAO_CONTABILIZACAO WHERE (CD_REQUISICAO = " & Codigo_Numerico(ed_Requisicao.Text) & ") ORDER BY CD_ITEM"
 
             Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name,
                                  Me.Name,

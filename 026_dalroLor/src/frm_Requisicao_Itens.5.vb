@@ -331,7 +331,7 @@ Partial Public Class frm_Requisicao_Itens
                 .ActiveConnection = CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
 
-                myItens_Atualiza = "SELECT * FROM DBO.TBL_REQUISICAO_ITENS WHERE (CD_REQUISICAO = " & CLng(Val(Me.ed_Requisicao.Text)) & ")"
+                myItens_Atualiza = "SELECT * FROM DBO.TBL_REQUISICAO_ITENS WHERE (CD_REQUISICAO = " & CLng(Val(Me.ed_Requisicao.Text)) & ") ORDER BY CD_ITEM"
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, TbItens_Atualiza, myItens_Atualiza)
                 myItens_Atualiza = String.Empty
 

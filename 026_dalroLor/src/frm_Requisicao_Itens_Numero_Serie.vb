@@ -605,7 +605,7 @@ Public Class frm_Requisicao_Itens_Numero_Serie
             TbItens.ActiveConnection = ConexaoBd.CnBanco
             TbItens.CursorLocation = CursorLocationEnum.adUseClient
 
-            Dim sSql As String = String.Format("SELECT * FROM DBO.TBL_REQUISICAO_ITENS_NUMEROS_SERIE WHERE (CD_REQUISICAO = {0}) AND (CD_ITEM_ORDEM = {1})", Me.ed_Lancamento.Text, frm_Requisicao_Itens.ed_Item.Text)
+            Dim sSql As String = String.Format("SELECT * FROM DBO.TBL_REQUISICAO_ITENS_NUMEROS_SERIE WHERE (CD_REQUISICAO = {0}) AND (CD_ITEM_ORDEM = {1}) ORDER BY CD_ITEM", Me.ed_Lancamento.Text, frm_Requisicao_Itens.ed_Item.Text)
             Call Procedures.Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbItens, sSql)
 
             If TbItens.RecordCount > 0 Then

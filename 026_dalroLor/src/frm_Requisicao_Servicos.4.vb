@@ -240,7 +240,7 @@ Partial Public Class frm_Requisicao_Servicos
                 .CursorLocation = CursorLocationEnum.adUseClient
             End With
             '
-            SqlString = "SELECT * FROM DBO.TBL_REQUISICAO_SERVICOS WHERE (CD_REQUISICAO = " & CLng(Val(ed_Requisicao.Text)) & ")"
+            SqlString = "SELECT * FROM DBO.TBL_REQUISICAO_SERVICOS WHERE (CD_REQUISICAO = " & CLng(Val(ed_Requisicao.Text)) & ") ORDER BY CD_ITEM"
             '
             Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Name, 0, Tb, SqlString)
             SqlString = String.Empty

@@ -260,7 +260,7 @@ Partial Public Class frm_Requisicao_Simplificada
                 ' sees the old numbers while each UPDATE rewrites the table.
                 .CursorLocation = CursorLocationEnum.adUseClient
 
-                Comando = "SELECT * FROM DBO.TBL_REQUISICAO_ITENS WHERE (CD_REQUISICAO = " & lbl_Cod.Text & ")"
+                Comando = "SELECT * FROM DBO.TBL_REQUISICAO_ITENS WHERE (CD_REQUISICAO = " & lbl_Cod.Text & ") ORDER BY CD_ITEM"
 
                 Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, Rst, Comando)
 
@@ -289,7 +289,7 @@ Partial Public Class frm_Requisicao_Simplificada
 
                 ' Services are numbered from 1 on their own, apart from materials, so a material
                 ' line and a service line can share the same CD_ITEM.
-                Comando = "SELECT * FROM DBO.TBL_REQUISICAO_SERVICOS WHERE (CD_REQUISICAO = " & lbl_Cod.Text & ")"
+                Comando = "SELECT * FROM DBO.TBL_REQUISICAO_SERVICOS WHERE (CD_REQUISICAO = " & lbl_Cod.Text & ") ORDER BY CD_ITEM"
 
                 Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, Rst, Comando)
 

@@ -653,7 +653,7 @@ Sair:       Me.st_Status.Text = "Pronto."
 
                 Dim Cd_Rota As String = Codigo_Numerico(Me.ed_Rota.Text)
 
-                Sql = "SELECT * FROM DBO.TBL_ROTAS_CIDADES WHERE (CD_ROTA = " + Cd_Rota + ")"
+                Sql = "SELECT * FROM DBO.TBL_ROTAS_CIDADES WHERE (CD_ROTA = " + Cd_Rota + ") ORDER BY CD_ITEM"
                 Call Procedures.Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, 0, Rst, Sql)
                 Sql = String.Empty
 

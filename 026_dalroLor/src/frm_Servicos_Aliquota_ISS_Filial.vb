@@ -514,7 +514,7 @@ Public Class frm_Servicos_Aliquota_ISS_Filial
             With RsAux
                 .ActiveConnection = CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
-                Sql = "SELECT * FROM DBO.TBL_MATERIAIS_SERVICOS_ALIQUOTA_ISS_FILIAL WHERE (CD_SERVICO = " & Val(ed_Material.Text) & ")"
+                Sql = "SELECT * FROM DBO.TBL_MATERIAIS_SERVICOS_ALIQUOTA_ISS_FILIAL WHERE (CD_SERVICO = " & Val(ed_Material.Text) & ") ORDER BY CD_ITEM"
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Name, Nothing, RsAux, Sql)
                 Sql = String.Empty
                 If .RecordCount > 0 Then

@@ -375,7 +375,7 @@ Partial Public Class frm_Tabela_Contabil
                 .ActiveConnection = CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
-                Sql = "SELECT * FROM DBO.TBL_CONTABIL_TABELA_CONTABIL_CONFIGURACAO WHERE (CD_TABELA_CONTABIL = " & lbl_Cod.Text & strClausulaEmpresa & ")"
+                Sql = "SELECT * FROM DBO.TBL_CONTABIL_TABELA_CONTABIL_CONFIGURACAO WHERE (CD_TABELA_CONTABIL = " & lbl_Cod.Text & strClausulaEmpresa & ") ORDER BY CD_ITEM"
 
                 '   Abre o RecordSet.
                 Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, Tb, Sql)

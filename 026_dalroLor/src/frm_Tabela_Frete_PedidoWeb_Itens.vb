@@ -520,7 +520,7 @@ Public Class frm_Tabela_Frete_PedidoWeb_Itens
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = 3
 
-                SQL = "SELECT * FROM DBO.TBL_TABELA_FRETE_ITENS WHERE (CD_FRETE = " & frm_Tabela_Frete_PedidoWeb.lbl_Cod.Text & ")"
+                SQL = "SELECT * FROM DBO.TBL_TABELA_FRETE_ITENS WHERE (CD_FRETE = " & frm_Tabela_Frete_PedidoWeb.lbl_Cod.Text & ") ORDER BY CD_ITEM"
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbEntidades, SQL)
                 SQL = String.Empty
 

@@ -138,7 +138,7 @@ Partial Public Class frm_Tabela_Precos_Itens
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
 
-                Sql = "SELECT * FROM DBO.TBL_TABELA_PRECOS_ITENS WHERE (CD_TABELA_PRECO = " & Val(ed_Tabela.Text) & ")"
+                Sql = "SELECT * FROM DBO.TBL_TABELA_PRECOS_ITENS WHERE (CD_TABELA_PRECO = " & Val(ed_Tabela.Text) & ") ORDER BY CD_ITEM"
 
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbItens, Sql)
 

@@ -634,7 +634,7 @@ Public Class frm_Tipo_Atendimento_Servicos_Autorizados
 
                 Dim TSQL As String
 
-                TSQL = "SELECT * FROM DBO.TBL_TIPO_ATENDIMENTO_SERVICOS_AUTORIZADOS WHERE (CD_TIPO_ATENDIMENTO = " & CLng(Val(ed_Entidade.Text)) & ")"
+                TSQL = "SELECT * FROM DBO.TBL_TIPO_ATENDIMENTO_SERVICOS_AUTORIZADOS WHERE (CD_TIPO_ATENDIMENTO = " & CLng(Val(ed_Entidade.Text)) & ") ORDER BY CD_ITEM"
 
                 Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Name, Nothing,
                                DsItens, TSQL)

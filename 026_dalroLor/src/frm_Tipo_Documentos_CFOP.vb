@@ -447,7 +447,7 @@ Public Class frm_Tipo_Documentos_CFOP
             With TbAux
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = 3
-                Sql_Servidor = "SELECT * FROM DBO.TBL_TIPO_DOCUMENTOS_CFOP WHERE (CD_TIPODOCUMENTO = " & Codigo_Numerico(ed_Tipo_Documento.Text) & ")"
+                Sql_Servidor = "SELECT * FROM DBO.TBL_TIPO_DOCUMENTOS_CFOP WHERE (CD_TIPODOCUMENTO = " & Codigo_Numerico(ed_Tipo_Documento.Text) & ") ORDER BY CD_ITEM"
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbAux, Sql_Servidor)
                 Sql_Servidor = String.Empty
                 Dim Contador As Integer

@@ -475,7 +475,7 @@ Public Class frm_Usuarios_Departamentos_Permitidos
             With Tabela
                 .ActiveConnection = CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
-                SQL = "SELECT * FROM DBO.TBL_USUARIOS_DEPARTAMENTOS_PERMISSOES WHERE (CD_CODUSUARIO = " & CLng(Val(ed_Usuario_Fluxo.Text)) & ")"
+                SQL = "SELECT * FROM DBO.TBL_USUARIOS_DEPARTAMENTOS_PERMISSOES WHERE (CD_CODUSUARIO = " & CLng(Val(ed_Usuario_Fluxo.Text)) & ") ORDER BY CD_ITEM"
                 Abrir_RecordSet(MethodBase.GetCurrentMethod.Name, Name, 0, Tabela, SQL)
                 SQL = String.Empty
 

@@ -602,7 +602,7 @@ Public Class frm_Usuarios_Fluxograma_Faturamento
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
                 '-----------------------------------------------------------------------------------------------------------------
                 Dim Cd_Usuario_Fluxo As Long = Codigo_Usuario_Fluxo()
-                Ie = "SELECT * FROM DBO.TBL_USUARIOS_FLUXOGRAMA_FATURAMENTO WHERE (CD_CODUSUARIO = " & Cd_Usuario_Fluxo & ")"
+                Ie = "SELECT * FROM DBO.TBL_USUARIOS_FLUXOGRAMA_FATURAMENTO WHERE (CD_CODUSUARIO = " & Cd_Usuario_Fluxo & ") ORDER BY CD_ITEM"
                 Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbFluxograma, Ie)
                 Ie = String.Empty
                 '------------------------------------------------------------------------------------------------

@@ -548,7 +548,7 @@ Public Class frm_Usuarios_Permissoes_Compras
                 .ActiveConnection = CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
-                Buffer = "SELECT * FROM DBO.TBL_USUARIOS_PERMISSOES_COMPRAS WHERE (CD_CODUSUARIO = " & CLng(Me.ed_Usuario_Fluxo.Text) & ")"
+                Buffer = "SELECT * FROM DBO.TBL_USUARIOS_PERMISSOES_COMPRAS WHERE (CD_CODUSUARIO = " & CLng(Me.ed_Usuario_Fluxo.Text) & ") ORDER BY CD_ITEM"
 
                 Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, TbUpdItem, Buffer)
                 Buffer = String.Empty

@@ -546,7 +546,7 @@ Public Class frm_Usuarios_Situacoes
                 .CursorLocation = CursorLocationEnum.adUseClient
 
                 ConsultaSQL = "SELECT * FROM DBO.TBL_USUARIOS_SITUACOES " &
-                              "WHERE (CD_CODUSUARIO = " & CLng(Val(Me.ed_Usuario_Fluxo.Text)) & ")"
+                              "WHERE (CD_CODUSUARIO = " & CLng(Val(Me.ed_Usuario_Fluxo.Text)) & ") ORDER BY CD_ITEM"
 
                 Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, TbAux, ConsultaSQL)
                 ConsultaSQL = String.Empty

@@ -543,7 +543,7 @@ Public Class frm_Usuarios_Status_Situacoes
             With TbBaixa
                 .ActiveConnection = CnBanco                                                             ' Informa qual a Conexão da Tabela
                 .CursorLocation = 3
-                Dim X_SQL As String = "SELECT * FROM DBO.TBL_USUARIOS_STATUS_SITUACOES WHERE (CD_CODUSUARIO = " & CLng(Val(Me.ed_Usuario_Fluxo.Text)) & ")"
+                Dim X_SQL As String = "SELECT * FROM DBO.TBL_USUARIOS_STATUS_SITUACOES WHERE (CD_CODUSUARIO = " & CLng(Val(Me.ed_Usuario_Fluxo.Text)) & ") ORDER BY CD_ITEM"
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, TbBaixa, X_SQL)
                 X_SQL = String.Empty
 

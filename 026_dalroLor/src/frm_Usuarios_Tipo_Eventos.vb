@@ -413,7 +413,7 @@ Public Class frm_Usuarios_Tipo_Eventos
                 .ActiveConnection = CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
             End With
-            SQL_3 = "SELECT * FROM DBO.TBL_USUARIOS_TIPO_EVENTOS WHERE (CD_CODUSUARIO = " & Val(ed_Usuario_Fluxo.Text) & ")"
+            SQL_3 = "SELECT * FROM DBO.TBL_USUARIOS_TIPO_EVENTOS WHERE (CD_CODUSUARIO = " & Val(ed_Usuario_Fluxo.Text) & ") ORDER BY CD_ITEM"
             Abrir_RecordSet(MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbGeral, SQL_3)
             SQL_3 = String.Empty
             If TbGeral.RecordCount > 0 Then

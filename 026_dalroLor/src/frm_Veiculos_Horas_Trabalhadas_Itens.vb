@@ -645,7 +645,7 @@ Public Class frm_Veiculos_Horas_Trabalhadas_Itens
 
             End With
 
-            sSql = "SELECT * FROM DBO.TBL_VEICULOS_HORAS_TRABALHADAS_ITENS WHERE (CD_LANCAMENTO = " & frm_Veiculos_Horas_Trabalhadas.lbl_Cod.Text & ")"
+            sSql = "SELECT * FROM DBO.TBL_VEICULOS_HORAS_TRABALHADAS_ITENS WHERE (CD_LANCAMENTO = " & frm_Veiculos_Horas_Trabalhadas.lbl_Cod.Text & ") ORDER BY CD_ITEM"
             Call Abrir_RecordSet(MethodBase.GetCurrentMethod.Name, Name, 0, TB, sSql)
             sSql = String.Empty
 

@@ -595,7 +595,7 @@ Public Class frm_Vendedor_Comissao
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
 
-                _Sql = "SELECT * FROM DBO.TBL_ENTIDADES_VENDEDORES_COMISSOES WHERE (CD_VENDEDOR = " & Val(ed_Vendedor.Text) & ")"
+                _Sql = "SELECT * FROM DBO.TBL_ENTIDADES_VENDEDORES_COMISSOES WHERE (CD_VENDEDOR = " & Val(ed_Vendedor.Text) & ") ORDER BY CD_ITEM"
                 Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, Tb_Atualiza, _Sql)
                 _Sql = String.Empty
                 ' Renumbers the seller's items as 1..n in the order the recordset returns them,
