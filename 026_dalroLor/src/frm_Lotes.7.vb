@@ -90,24 +90,24 @@ Partial Public Class frm_Lotes
                           " OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%' OR CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
 
                     Try
-                    Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rst, Sql)
-                    Sql = String.Empty
+                        Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rst, Sql)
+                        Sql = String.Empty
 
-                    If .RecordCount = 0 Then
+                        If .RecordCount = 0 Then
 
-                        Provider_Erro(frm_Principal.ErrorProvider, txt_Produto, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
-                        e.Cancel = True
+                            Provider_Erro(frm_Principal.ErrorProvider, txt_Produto, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
+                            e.Cancel = True
 
-                    Else
+                        Else
 
-                        lbl_Produto.Text = .Fields("DS_MATERIAL").Value
+                            lbl_Produto.Text = .Fields("DS_MATERIAL").Value
 
-                        txt_SubGrupo.Text = .Fields("CD_SUBGRUPO").Value
-                        lbl_SubGrupo.Text = .Fields("DS_SUBGRUPO").Value
+                            txt_SubGrupo.Text = .Fields("CD_SUBGRUPO").Value
+                            lbl_SubGrupo.Text = .Fields("DS_SUBGRUPO").Value
 
-                        Provider_Erro(frm_Principal.ErrorProvider, txt_Produto, "", ErrorIconAlignment.MiddleLeft)
+                            Provider_Erro(frm_Principal.ErrorProvider, txt_Produto, "", ErrorIconAlignment.MiddleLeft)
 
-                    End If
+                        End If
 
                     Finally
                         If (.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then .Close()

@@ -129,25 +129,25 @@ Partial Public Class frm_Materiais_Conferencia_Estoque
             Sr_Arquivo = IO.File.OpenText(Ds_Arquivo)
             Try
 
-            Ds_Linha = Sr_Arquivo.ReadLine()
-            While Ds_Linha IsNot Nothing
-                'Checa se o Arquivo foi setado com o Separador ","
-                If Ds_Linha.Contains(",") Then
-                    Dim Ds_Conteudo() As String = Split(Ds_Linha, ",")
-                    Ds_Produto = Ds_Conteudo(0)
-                    Ds_Quantidade = Ds_Conteudo(1)
-                    Ds_Quantidade = CDbl(Replace(Ds_Quantidade, ".", ","))
-                Else ' Não
-                    Ds_Quantidade = Replace(Mid(Ds_Linha, 1, 4), " ", "")
-                    Ds_Produto = Mid(Ds_Linha, 5, 13)
-                End If
-
-                Verifica_Produto_Coletor(Ds_Produto, Ds_Quantidade)
-
-                txt_DescCampo = ""
-
                 Ds_Linha = Sr_Arquivo.ReadLine()
-            End While
+                While Ds_Linha IsNot Nothing
+                    'Checa se o Arquivo foi setado com o Separador ","
+                    If Ds_Linha.Contains(",") Then
+                        Dim Ds_Conteudo() As String = Split(Ds_Linha, ",")
+                        Ds_Produto = Ds_Conteudo(0)
+                        Ds_Quantidade = Ds_Conteudo(1)
+                        Ds_Quantidade = CDbl(Replace(Ds_Quantidade, ".", ","))
+                    Else ' Não
+                        Ds_Quantidade = Replace(Mid(Ds_Linha, 1, 4), " ", "")
+                        Ds_Produto = Mid(Ds_Linha, 5, 13)
+                    End If
+
+                    Verifica_Produto_Coletor(Ds_Produto, Ds_Quantidade)
+
+                    txt_DescCampo = ""
+
+                    Ds_Linha = Sr_Arquivo.ReadLine()
+                End While
 
             Finally
                 Sr_Arquivo.Close()

@@ -74,26 +74,26 @@ Partial Public Class frm_Materiais_Etiquetas
 
     Private Async Function BaixarImagemCodigoBarra(caminho As String, enderecoBase As String) As Task(Of Byte())
         Using cliente As New HttpClient() With {.BaseAddress = New Uri(enderecoBase)}
-        Using resposta As HttpResponseMessage = Await cliente.GetAsync(caminho)
+            Using resposta As HttpResponseMessage = Await cliente.GetAsync(caminho)
 
-        ' Any status other than 200 returns Nothing, so callers must handle a missing image.
-        If resposta.StatusCode = HttpStatusCode.OK Then
-            If Not Directory.Exists("Arquivos") Then
-                Directory.CreateDirectory("Arquivos")
-            End If
+                ' Any status other than 200 returns Nothing, so callers must handle a missing image.
+                If resposta.StatusCode = HttpStatusCode.OK Then
+                    If Not Directory.Exists("Arquivos") Then
+                        Directory.CreateDirectory("Arquivos")
+                    End If
 
-            ' Relative path under the current directory; each call overwrites the same SVG and PNG
-            ' files.
-            File.WriteAllBytes("Arquivos\\codigoBarra.svg", Await resposta.Content.ReadAsByteArrayAsync())
+                    ' Relative path under the current directory; each call overwrites the same SVG and PNG
+                    ' files.
+                    File.WriteAllBytes("Arquivos\\codigoBarra.svg", Await resposta.Content.ReadAsByteArrayAsync())
 
-            Using imagem As Bitmap = SvgDocument.Open("Arquivos\\codigoBarra.svg").Draw()
-                imagem.Save("Arquivos\\codigoBarra.png", ImageFormat.Png)
+                    Using imagem As Bitmap = SvgDocument.Open("Arquivos\\codigoBarra.svg").Draw()
+                        imagem.Save("Arquivos\\codigoBarra.png", ImageFormat.Png)
+                    End Using
+
+                    Return Convert.FromBase64String(Convert.ToBase64String(File.ReadAllBytes("Arquivos\\codigoBarra.png")))
+                End If
+
             End Using
-
-            Return Convert.FromBase64String(Convert.ToBase64String(File.ReadAllBytes("Arquivos\\codigoBarra.png")))
-        End If
-
-        End Using
         End Using
 
         Return Nothing

@@ -50,15 +50,15 @@ Partial Public Class frm_Materiais_Manutencao
 
                     Try
 
-                    If .RecordCount = 0 Then
-                        Provider_Erro(frm_Principal.ErrorProvider, txt_Classificacao, "Nenhuma Marca com este Código.", ErrorIconAlignment.MiddleLeft)
-                        ' Cancelling keeps focus in the field until the code exists or the text is
-                        ' no longer numeric.
-                        e.Cancel = True
-                    Else
-                        lbl_Classificacao.Text = .Fields("DS_CLASSIFICACAO").Value
-                        Provider_Erro(frm_Principal.ErrorProvider, txt_Classificacao, "", ErrorIconAlignment.MiddleLeft)
-                    End If
+                        If .RecordCount = 0 Then
+                            Provider_Erro(frm_Principal.ErrorProvider, txt_Classificacao, "Nenhuma Marca com este Código.", ErrorIconAlignment.MiddleLeft)
+                            ' Cancelling keeps focus in the field until the code exists or the text is
+                            ' no longer numeric.
+                            e.Cancel = True
+                        Else
+                            lbl_Classificacao.Text = .Fields("DS_CLASSIFICACAO").Value
+                            Provider_Erro(frm_Principal.ErrorProvider, txt_Classificacao, "", ErrorIconAlignment.MiddleLeft)
+                        End If
 
                     Finally
                         .Close()

@@ -310,34 +310,34 @@ Partial Public Class frm_Materiais_Promocao
                     End If
 
                     Try
-                    If .RecordCount = 0 Then
-                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Produto, "Nenhum Produto com este Código.", ErrorIconAlignment.MiddleLeft)
-                        e.Cancel = True
-                    Else
-                        Dim Ds_Produto As String = CStr(!DS_MATERIAL.Value)
-                        Dim Vl_Venda_Produto As Double = CDbl(!VL_VENDA.Value)
-                        Dim Pr_Desconto_Produto As Double = CDbl(txt_PrDesconto.Text)
-
-                        lbl_Produto.Text = Ds_Produto
-                        txt_Produto.Text = !CD_MATERIAL.Value
-
-                        lbl_VlVenda.Text = Format(Vl_Venda_Produto, "Standard")
-
-                        lbl_Produto.Text = lbl_Produto.Text & "   VALOR VENDA: " & !VL_VENDA.Value
-
-                        '---> Mostra o custo médio
-                        lbl_Produto.Text += "   CUSTO MÉDIO: " + Format(CDbl(Busca_CustoMedio(txt_Produto.Text, Codigo_Filial)), "Standard")
-
-                        If Pr_Desconto_Produto > 0 Then
-                            txt_VlPromocao.Text = Vl_Venda_Produto - (Vl_Venda_Produto * (Pr_Desconto_Produto / 100))
+                        If .RecordCount = 0 Then
+                            Call Provider_Erro(frm_Principal.ErrorProvider, txt_Produto, "Nenhum Produto com este Código.", ErrorIconAlignment.MiddleLeft)
+                            e.Cancel = True
                         Else
-                            txt_VlPromocao.Text = !VL_VENDA.Value
+                            Dim Ds_Produto As String = CStr(!DS_MATERIAL.Value)
+                            Dim Vl_Venda_Produto As Double = CDbl(!VL_VENDA.Value)
+                            Dim Pr_Desconto_Produto As Double = CDbl(txt_PrDesconto.Text)
+
+                            lbl_Produto.Text = Ds_Produto
+                            txt_Produto.Text = !CD_MATERIAL.Value
+
+                            lbl_VlVenda.Text = Format(Vl_Venda_Produto, "Standard")
+
+                            lbl_Produto.Text = lbl_Produto.Text & "   VALOR VENDA: " & !VL_VENDA.Value
+
+                            '---> Mostra o custo médio
+                            lbl_Produto.Text += "   CUSTO MÉDIO: " + Format(CDbl(Busca_CustoMedio(txt_Produto.Text, Codigo_Filial)), "Standard")
+
+                            If Pr_Desconto_Produto > 0 Then
+                                txt_VlPromocao.Text = Vl_Venda_Produto - (Vl_Venda_Produto * (Pr_Desconto_Produto / 100))
+                            Else
+                                txt_VlPromocao.Text = !VL_VENDA.Value
+                            End If
+
+                            Call Provider_Erro(frm_Principal.ErrorProvider, txt_Produto, "", ErrorIconAlignment.MiddleLeft)
                         End If
 
-                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Produto, "", ErrorIconAlignment.MiddleLeft)
-                    End If
-
-                    .Close()
+                        .Close()
                     Finally
                         If .State = ObjectStateEnum.adStateOpen Then .Close()
                     End Try

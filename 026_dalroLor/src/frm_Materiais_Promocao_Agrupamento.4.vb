@@ -217,16 +217,16 @@ Partial Public Class frm_Materiais_Promocao_Agrupamento
                 Query = String.Empty
 
                 Try
-                If rs_Tabela.RecordCount = 0 Then
-                    Provider_Erro(frm_Principal.ErrorProvider, txt_FrPagto, "Nenhum Registro com este Código", ErrorIconAlignment.MiddleLeft)
-                    ' Cancelling keeps focus in the box until the code is found or the text is no
-                    ' longer numeric.
-                    e.Cancel = True
-                Else
-                    ' Only the first returned row is read.
-                    lbl_FrPagto.Text = rs_Tabela!DS_FORMA_PAGAMENTO.Value
-                    Provider_Erro(frm_Principal.ErrorProvider, txt_FrPagto, "", ErrorIconAlignment.MiddleLeft)
-                End If
+                    If rs_Tabela.RecordCount = 0 Then
+                        Provider_Erro(frm_Principal.ErrorProvider, txt_FrPagto, "Nenhum Registro com este Código", ErrorIconAlignment.MiddleLeft)
+                        ' Cancelling keeps focus in the box until the code is found or the text is no
+                        ' longer numeric.
+                        e.Cancel = True
+                    Else
+                        ' Only the first returned row is read.
+                        lbl_FrPagto.Text = rs_Tabela!DS_FORMA_PAGAMENTO.Value
+                        Provider_Erro(frm_Principal.ErrorProvider, txt_FrPagto, "", ErrorIconAlignment.MiddleLeft)
+                    End If
 
                 Finally
                     rs_Tabela.Close()

@@ -34,17 +34,17 @@ Partial Public Class frm_Materiais_SubGrupo
 
 
                     Try
-                    If .RecordCount = 0 Then
-                        Provider_Erro(frm_Principal.ErrorProvider, txt_CME_FUF, "Nenhuma Natureza com este Código.", Windows.Forms.ErrorIconAlignment.MiddleLeft)
-                        ' Cancelling keeps focus in this box until the user enters a code that
-                        ' exists or clears the field.
-                        e.Cancel = True
-                    Else
-                        ' Only the first row's description is shown if the code matches more than
-                        ' one row.
-                        lbl_CME_FUF.Text = .Fields("DS_CME").Value
-                        Provider_Erro(frm_Principal.ErrorProvider, txt_CME_FUF, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
-                    End If
+                        If .RecordCount = 0 Then
+                            Provider_Erro(frm_Principal.ErrorProvider, txt_CME_FUF, "Nenhuma Natureza com este Código.", Windows.Forms.ErrorIconAlignment.MiddleLeft)
+                            ' Cancelling keeps focus in this box until the user enters a code that
+                            ' exists or clears the field.
+                            e.Cancel = True
+                        Else
+                            ' Only the first row's description is shown if the code matches more than
+                            ' one row.
+                            lbl_CME_FUF.Text = .Fields("DS_CME").Value
+                            Provider_Erro(frm_Principal.ErrorProvider, txt_CME_FUF, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
+                        End If
                     Finally
                         If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
                     End Try
@@ -111,13 +111,13 @@ Partial Public Class frm_Materiais_SubGrupo
                     strSQL = String.Empty
 
                     Try
-                    If .RecordCount = 0 Then
-                        Provider_Erro(frm_Principal.ErrorProvider, txt_CME_DUF, "Nenhuma Natureza com este Código.", Windows.Forms.ErrorIconAlignment.MiddleLeft)
-                        e.Cancel = True
-                    Else
-                        lbl_CME_DUF.Text = .Fields("DS_CME").Value
-                        Provider_Erro(frm_Principal.ErrorProvider, txt_CME_DUF, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
-                    End If
+                        If .RecordCount = 0 Then
+                            Provider_Erro(frm_Principal.ErrorProvider, txt_CME_DUF, "Nenhuma Natureza com este Código.", Windows.Forms.ErrorIconAlignment.MiddleLeft)
+                            e.Cancel = True
+                        Else
+                            lbl_CME_DUF.Text = .Fields("DS_CME").Value
+                            Provider_Erro(frm_Principal.ErrorProvider, txt_CME_DUF, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
+                        End If
                     Finally
                         If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
                     End Try
@@ -292,13 +292,13 @@ Partial Public Class frm_Materiais_SubGrupo
                     strSQL = String.Empty
 
                     Try
-                    If .RecordCount = 0 Then
-                        Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Ctb, "Nenhum Registro Encontrado com este Código.", Windows.Forms.ErrorIconAlignment.MiddleLeft)
-                        e.Cancel = True
-                    Else
-                        lbl_Conta_Ctb.Text = .Fields("DS_CONTA").Value
-                        Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Ctb, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
-                    End If
+                        If .RecordCount = 0 Then
+                            Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Ctb, "Nenhum Registro Encontrado com este Código.", Windows.Forms.ErrorIconAlignment.MiddleLeft)
+                            e.Cancel = True
+                        Else
+                            lbl_Conta_Ctb.Text = .Fields("DS_CONTA").Value
+                            Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Ctb, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
+                        End If
                     Finally
                         If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
                     End Try
@@ -401,13 +401,13 @@ Partial Public Class frm_Materiais_SubGrupo
                     strSQL = String.Empty
 
                     Try
-                    If .RecordCount = 0 Then
-                        Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Gerencial_Entrada, "Nenhum Registro com este Código", Windows.Forms.ErrorIconAlignment.MiddleLeft)
-                        e.Cancel = True
-                    Else
-                        lbl_Conta_Gerencial_Entrada.Text = .Fields("DS_CONTA_GERENCIAL").Value
-                        Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Gerencial_Entrada, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
-                    End If
+                        If .RecordCount = 0 Then
+                            Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Gerencial_Entrada, "Nenhum Registro com este Código", Windows.Forms.ErrorIconAlignment.MiddleLeft)
+                            e.Cancel = True
+                        Else
+                            lbl_Conta_Gerencial_Entrada.Text = .Fields("DS_CONTA_GERENCIAL").Value
+                            Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Gerencial_Entrada, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
+                        End If
                     Finally
                         If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
                     End Try
@@ -480,13 +480,13 @@ Partial Public Class frm_Materiais_SubGrupo
                     strSQL = String.Empty
 
                     Try
-                    If .RecordCount = 0 Then
-                        Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo_Venda, "Nenhum Registro com este Código.", Windows.Forms.ErrorIconAlignment.MiddleLeft)
-                        e.Cancel = True
-                    Else
-                        lbl_Centro_Custo_Venda.Text = .Fields("DS_CENTRO_CUSTO").Value
-                        Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo_Venda, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
-                    End If
+                        If .RecordCount = 0 Then
+                            Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo_Venda, "Nenhum Registro com este Código.", Windows.Forms.ErrorIconAlignment.MiddleLeft)
+                            e.Cancel = True
+                        Else
+                            lbl_Centro_Custo_Venda.Text = .Fields("DS_CENTRO_CUSTO").Value
+                            Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo_Venda, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
+                        End If
                     Finally
                         If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
                     End Try

@@ -37,15 +37,15 @@ Partial Public Class frm_Materiais_SubGrupo
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, RsGerencial, sql)
                     sql = String.Empty
                     Try
-                    If .RecordCount = 0 Then
-                        Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Gerencial_Saida, "Nenhum Registro com este Código", ErrorIconAlignment.MiddleLeft)
-                        ' Keeping Cancel set holds focus here. Any exception goes to the Catch
-                        ' without setting Cancel, so focus can still leave.
-                        e.Cancel = True
-                    Else
-                        lbl_Conta_Gerencial_Saida.Text = .Fields("DS_CONTA_GERENCIAL").Value
-                        Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Gerencial_Saida, "", ErrorIconAlignment.MiddleLeft)
-                    End If
+                        If .RecordCount = 0 Then
+                            Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Gerencial_Saida, "Nenhum Registro com este Código", ErrorIconAlignment.MiddleLeft)
+                            ' Keeping Cancel set holds focus here. Any exception goes to the Catch
+                            ' without setting Cancel, so focus can still leave.
+                            e.Cancel = True
+                        Else
+                            lbl_Conta_Gerencial_Saida.Text = .Fields("DS_CONTA_GERENCIAL").Value
+                            Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Gerencial_Saida, "", ErrorIconAlignment.MiddleLeft)
+                        End If
                     Finally
                         If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
                     End Try
@@ -127,13 +127,13 @@ Partial Public Class frm_Materiais_SubGrupo
                     Dim sql As String = $"SELECT DS_CONTA FROM DBO.TBL_CONTABIL_PLANO_CONTAS WHERE CD_CONTA = {txt_Conta_Ctb_APrazo.Text} AND CD_EMPRESA = {Codigo_Empresa} AND X_TIPO = 0 "
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, RsContabil, sql)
                     Try
-                    If .RecordCount = 0 Then
-                        Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Ctb_APrazo, "Nenhum Registro Encontrado com este Código.", ErrorIconAlignment.MiddleLeft)
-                        e.Cancel = True
-                    Else
-                        lbl_Conta_Ctb_APrazo.Text = .Fields("DS_CONTA").Value
-                        Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Ctb_APrazo, "", ErrorIconAlignment.MiddleLeft)
-                    End If
+                        If .RecordCount = 0 Then
+                            Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Ctb_APrazo, "Nenhum Registro Encontrado com este Código.", ErrorIconAlignment.MiddleLeft)
+                            e.Cancel = True
+                        Else
+                            lbl_Conta_Ctb_APrazo.Text = .Fields("DS_CONTA").Value
+                            Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Ctb_APrazo, "", ErrorIconAlignment.MiddleLeft)
+                        End If
                     Finally
                         If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
                     End Try
@@ -238,13 +238,13 @@ Partial Public Class frm_Materiais_SubGrupo
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rs, sql)
                     sql = String.Empty
                     Try
-                    If .RecordCount = 0 Then
-                        Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo_Compra, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
-                        e.Cancel = True
-                    Else
-                        lbl_Centro_Custo_Compra.Text = .Fields("DS_CENTRO_CUSTO").Value
-                        Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo_Compra, "", ErrorIconAlignment.MiddleLeft)
-                    End If
+                        If .RecordCount = 0 Then
+                            Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo_Compra, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
+                            e.Cancel = True
+                        Else
+                            lbl_Centro_Custo_Compra.Text = .Fields("DS_CENTRO_CUSTO").Value
+                            Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo_Compra, "", ErrorIconAlignment.MiddleLeft)
+                        End If
                     Finally
                         If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
                     End Try
@@ -313,13 +313,13 @@ Partial Public Class frm_Materiais_SubGrupo
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rs, sql)
                     sql = String.Empty
                     Try
-                    If .RecordCount = 0 Then
-                        Provider_Erro(frm_Principal.ErrorProvider, txt_Grade_Tributaria, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
-                        e.Cancel = True
-                    Else
-                        lbl_Grade_Tributaria.Text = .Fields("DS_GRADE").Value
-                        Provider_Erro(frm_Principal.ErrorProvider, txt_Grade_Tributaria, "", ErrorIconAlignment.MiddleLeft)
-                    End If
+                        If .RecordCount = 0 Then
+                            Provider_Erro(frm_Principal.ErrorProvider, txt_Grade_Tributaria, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
+                            e.Cancel = True
+                        Else
+                            lbl_Grade_Tributaria.Text = .Fields("DS_GRADE").Value
+                            Provider_Erro(frm_Principal.ErrorProvider, txt_Grade_Tributaria, "", ErrorIconAlignment.MiddleLeft)
+                        End If
                     Finally
                         If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
                     End Try
@@ -384,13 +384,13 @@ Partial Public Class frm_Materiais_SubGrupo
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rs, sql)
                     sql = String.Empty
                     Try
-                    If .RecordCount = 0 Then
-                        Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo_Pis_Retido, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
-                        e.Cancel = True
-                    Else
-                        lbl_Centro_Custo_Pis_Retido.Text = .Fields("DS_CENTRO_CUSTO").Value
-                        Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo_Pis_Retido, "", ErrorIconAlignment.MiddleLeft)
-                    End If
+                        If .RecordCount = 0 Then
+                            Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo_Pis_Retido, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
+                            e.Cancel = True
+                        Else
+                            lbl_Centro_Custo_Pis_Retido.Text = .Fields("DS_CENTRO_CUSTO").Value
+                            Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo_Pis_Retido, "", ErrorIconAlignment.MiddleLeft)
+                        End If
                     Finally
                         If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
                     End Try

@@ -45,15 +45,15 @@ Partial Public Class frm_Materiais_SubGrupo
                     ' Cancelling Validating holds focus in this textbox until the code is found or
                     ' the text is made non-numeric.
                     Try
-                    If .RecordCount = 0 Then
-                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Gerencial_Pis_Retido, "Nenhum Registro com este Código", ErrorIconAlignment.MiddleLeft)
-                        e.Cancel = True
-                    Else
-                        ' Only the first row's description is shown. A NULL description cannot be
-                        ' converted to String and ends up in the Catch below.
-                        lbl_Conta_Gerencial_Pis_Retido.Text = .Fields("DS_CONTA_GERENCIAL").Value
-                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Gerencial_Pis_Retido, "", ErrorIconAlignment.MiddleLeft)
-                    End If
+                        If .RecordCount = 0 Then
+                            Call Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Gerencial_Pis_Retido, "Nenhum Registro com este Código", ErrorIconAlignment.MiddleLeft)
+                            e.Cancel = True
+                        Else
+                            ' Only the first row's description is shown. A NULL description cannot be
+                            ' converted to String and ends up in the Catch below.
+                            lbl_Conta_Gerencial_Pis_Retido.Text = .Fields("DS_CONTA_GERENCIAL").Value
+                            Call Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Gerencial_Pis_Retido, "", ErrorIconAlignment.MiddleLeft)
+                        End If
 
                     Finally
                         If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
@@ -140,13 +140,13 @@ Partial Public Class frm_Materiais_SubGrupo
                     Sql = String.Empty
 
                     Try
-                    If .RecordCount = 0 Then
-                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo_Cofins_Retido, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
-                        e.Cancel = True
-                    Else
-                        lbl_Centro_Custo_Cofins_Retido.Text = .Fields("DS_CENTRO_CUSTO").Value
-                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo_Cofins_Retido, "", ErrorIconAlignment.MiddleLeft)
-                    End If
+                        If .RecordCount = 0 Then
+                            Call Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo_Cofins_Retido, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
+                            e.Cancel = True
+                        Else
+                            lbl_Centro_Custo_Cofins_Retido.Text = .Fields("DS_CENTRO_CUSTO").Value
+                            Call Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo_Cofins_Retido, "", ErrorIconAlignment.MiddleLeft)
+                        End If
 
                     Finally
                         If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
@@ -222,14 +222,14 @@ Partial Public Class frm_Materiais_SubGrupo
                     Sql = String.Empty
 
                     Try
-                    If .RecordCount = 0 Then
-                        ' Unlike the cost centre message, this one has no trailing period.
-                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Gerencial_Cofins_Retido, "Nenhum Registro com este Código", ErrorIconAlignment.MiddleLeft)
-                        e.Cancel = True
-                    Else
-                        lbl_Conta_Gerencial_Cofins_Retido.Text = .Fields("DS_CONTA_GERENCIAL").Value
-                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Gerencial_Cofins_Retido, "", ErrorIconAlignment.MiddleLeft)
-                    End If
+                        If .RecordCount = 0 Then
+                            ' Unlike the cost centre message, this one has no trailing period.
+                            Call Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Gerencial_Cofins_Retido, "Nenhum Registro com este Código", ErrorIconAlignment.MiddleLeft)
+                            e.Cancel = True
+                        Else
+                            lbl_Conta_Gerencial_Cofins_Retido.Text = .Fields("DS_CONTA_GERENCIAL").Value
+                            Call Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Gerencial_Cofins_Retido, "", ErrorIconAlignment.MiddleLeft)
+                        End If
 
                     Finally
                         If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
@@ -304,13 +304,13 @@ Partial Public Class frm_Materiais_SubGrupo
                     Sql = String.Empty
 
                     Try
-                    If .RecordCount = 0 Then
-                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo_Iss_Retido, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
-                        e.Cancel = True
-                    Else
-                        lbl_Centro_Custo_Iss_Retido.Text = .Fields("DS_CENTRO_CUSTO").Value
-                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo_Iss_Retido, "", ErrorIconAlignment.MiddleLeft)
-                    End If
+                        If .RecordCount = 0 Then
+                            Call Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo_Iss_Retido, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
+                            e.Cancel = True
+                        Else
+                            lbl_Centro_Custo_Iss_Retido.Text = .Fields("DS_CENTRO_CUSTO").Value
+                            Call Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo_Iss_Retido, "", ErrorIconAlignment.MiddleLeft)
+                        End If
 
                     Finally
                         If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
@@ -384,13 +384,13 @@ Partial Public Class frm_Materiais_SubGrupo
                     Sql = String.Empty
 
                     Try
-                    If .RecordCount = 0 Then
-                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Gerencial_Iss_Retido, "Nenhum Registro com este Código", ErrorIconAlignment.MiddleLeft)
-                        e.Cancel = True
-                    Else
-                        lbl_Conta_Gerencial_Iss_Retido.Text = .Fields("DS_CONTA_GERENCIAL").Value
-                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Gerencial_Iss_Retido, "", ErrorIconAlignment.MiddleLeft)
-                    End If
+                        If .RecordCount = 0 Then
+                            Call Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Gerencial_Iss_Retido, "Nenhum Registro com este Código", ErrorIconAlignment.MiddleLeft)
+                            e.Cancel = True
+                        Else
+                            lbl_Conta_Gerencial_Iss_Retido.Text = .Fields("DS_CONTA_GERENCIAL").Value
+                            Call Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Gerencial_Iss_Retido, "", ErrorIconAlignment.MiddleLeft)
+                        End If
 
                     Finally
                         If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
@@ -468,13 +468,13 @@ Partial Public Class frm_Materiais_SubGrupo
                     Sql = String.Empty
 
                     Try
-                    If .RecordCount = 0 Then
-                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo_Inss_Retido, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
-                        e.Cancel = True
-                    Else
-                        lbl_Centro_Custo_Inss_Retido.Text = .Fields("DS_CENTRO_CUSTO").Value
-                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo_Inss_Retido, "", ErrorIconAlignment.MiddleLeft)
-                    End If
+                        If .RecordCount = 0 Then
+                            Call Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo_Inss_Retido, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
+                            e.Cancel = True
+                        Else
+                            lbl_Centro_Custo_Inss_Retido.Text = .Fields("DS_CENTRO_CUSTO").Value
+                            Call Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo_Inss_Retido, "", ErrorIconAlignment.MiddleLeft)
+                        End If
 
                     Finally
                         If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()

@@ -216,46 +216,46 @@ Public Class frm_Mensagem_Mobile
                 Dim Sql As String = ""
 
                 Try
-                With CmdLocal
-                    .ActiveConnection = CnBanco
-                    .CursorLocation = CursorLocationEnum.adUseClient
-                    ' Opens an updatable recordset with the table's columns only so AddNew has
-                    ' somewhere to add. The CD_ID = -1 condition keeps existing rows from being
-                    ' loaded.
-                    Sql = "SELECT * FROM DBO.TBL_MENSAGEM_MOBILE WHERE CD_ID = -1"
-                    .Open(Sql, , CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
-                    Sql = String.Empty
+                    With CmdLocal
+                        .ActiveConnection = CnBanco
+                        .CursorLocation = CursorLocationEnum.adUseClient
+                        ' Opens an updatable recordset with the table's columns only so AddNew has
+                        ' somewhere to add. The CD_ID = -1 condition keeps existing rows from being
+                        ' loaded.
+                        Sql = "SELECT * FROM DBO.TBL_MENSAGEM_MOBILE WHERE CD_ID = -1"
+                        .Open(Sql, , CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
+                        Sql = String.Empty
 
-                    For i = 0 To dgv_Usuario.RowCount - 1 Step 1
-                        ' X_GERAR comes from "0 AS X_GERAR" in Carrega_Grid, so only rows whose
-                        ' box was ticked to 1 get a message. Unticked rows stay 0.
-                        If Not IsDBNull(dgv_Usuario.Rows(i).Cells("X_GERAR").Value) AndAlso dgv_Usuario.Rows(i).Cells("X_GERAR").Value = 1 Then
-                            .AddNew()
-                            .Fields("CD_USUARIO").Value = Codigo_Usuario
-                            .Fields("CD_USUARIOAT").Value = Codigo_Usuario
-                            ' Stored from the text as typed. The IsDate check above is the only
-                            ' guard on its format.
-                            .Fields("DT_EMISSAO").Value = txt_DtEmissao.Text
-                            .Fields("DS_MENSAGEM").Value = txt_Mensagem.Text
-                            .Fields("CD_CODUSUARIO").Value = dgv_Usuario.Rows(i).Cells("CD_CODUSUARIO").Value
-                            ' Each message is written as soon as it is added, with no transaction
-                            ' opened here. An error partway through leaves the earlier
-                            ' salespeople's messages saved.
-                            .Update()
-                        End If
-                    Next
+                        For i = 0 To dgv_Usuario.RowCount - 1 Step 1
+                            ' X_GERAR comes from "0 AS X_GERAR" in Carrega_Grid, so only rows whose
+                            ' box was ticked to 1 get a message. Unticked rows stay 0.
+                            If Not IsDBNull(dgv_Usuario.Rows(i).Cells("X_GERAR").Value) AndAlso dgv_Usuario.Rows(i).Cells("X_GERAR").Value = 1 Then
+                                .AddNew()
+                                .Fields("CD_USUARIO").Value = Codigo_Usuario
+                                .Fields("CD_USUARIOAT").Value = Codigo_Usuario
+                                ' Stored from the text as typed. The IsDate check above is the only
+                                ' guard on its format.
+                                .Fields("DT_EMISSAO").Value = txt_DtEmissao.Text
+                                .Fields("DS_MENSAGEM").Value = txt_Mensagem.Text
+                                .Fields("CD_CODUSUARIO").Value = dgv_Usuario.Rows(i).Cells("CD_CODUSUARIO").Value
+                                ' Each message is written as soon as it is added, with no transaction
+                                ' opened here. An error partway through leaves the earlier
+                                ' salespeople's messages saved.
+                                .Update()
+                            End If
+                        Next
 
-                End With
+                    End With
 
                 Catch
                     ' Close refuses a recordset whose failed Update left its new row pending.
                     If CmdLocal.State = ObjectStateEnum.adStateOpen AndAlso Not CmdLocal.BOF AndAlso Not CmdLocal.EOF Then CmdLocal.CancelUpdate()
                     Throw
                 Finally
-                If CmdLocal.State = ObjectStateEnum.adStateOpen Then
-                    CmdLocal.Close()
-                End If
-                CmdLocal = Nothing
+                    If CmdLocal.State = ObjectStateEnum.adStateOpen Then
+                        CmdLocal.Close()
+                    End If
+                    CmdLocal = Nothing
                 End Try
             End If
         Catch ex As Exception
