@@ -250,13 +250,7 @@ Partial Public Class frm_Materiais_Atualiza_Estoque_Minimo_Filial
     End Sub
 
     Private Function Monta_Filtro_Lista(ByVal Ds_Lista As String, ByVal Ds_Campo As String) As String
-        Dim Ds_Retorno As String = ""
-        For Each Ds_Item As String In Split(Ds_Lista, ";")
-            If Trim(Ds_Item) <> "" Then
-                Ds_Retorno = Ds_Retorno & If(Ds_Retorno = "", "", " OR " & Ds_Campo & " = ") & Trim(Ds_Item)
-            End If
-        Next
-        Return Ds_Retorno
+        Return String.Join(" OR " & Ds_Campo & " = ", Codigos_Lista(Ds_Lista))
     End Function
 
 
