@@ -37,17 +37,6 @@ Public Class Materiais_Etiquetas_Agrotoxicos_Tests
             End Sub)
     End Sub
 
-    Private Shared Function Ler(Sql As String) As List(Of String)
-        Dim Linhas As New List(Of String)
-        Dim Rs As ADODB.Recordset = ConexaoBd.CnBanco.Execute(Sql)
-        Do While Not Rs.EOF
-            Linhas.Add(CStr(Rs.Fields(0).Value))
-            Rs.MoveNext()
-        Loop
-        Rs.Close()
-        Return Linhas
-    End Function
-
     Private Shared Sub Chamar(Tela As Form, Rotina As String, ParamArray Argumentos As Object())
         Tela.GetType().GetMethod(Rotina, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Tela, Argumentos)
     End Sub
@@ -66,7 +55,7 @@ Public Class Materiais_Etiquetas_Agrotoxicos_Tests
                     Achar(Of TextBox)(Tela, "ed_Material").Text = "10"
                     Chamar(Tela, "Atualiza_Item")
                 End Using
-                Itens = Ler("SELECT CD_MATERIAL_AGREGADO || ':' || CD_ITEM FROM TBL_MATERIAIS_AGREGADOS ORDER BY CD_MATERIAL_AGREGADO")
+                Itens = Tela_Teste.Linhas("SELECT CD_MATERIAL_AGREGADO || ':' || CD_ITEM FROM TBL_MATERIAIS_AGREGADOS ORDER BY CD_MATERIAL_AGREGADO").ToList()
             End Sub)
         Assert.Equal({"20:1", "30:2"}, Itens.ToArray())
     End Sub
@@ -85,7 +74,7 @@ Public Class Materiais_Etiquetas_Agrotoxicos_Tests
                     Achar(Of TextBox)(Tela, "ed_Material").Text = "10"
                     Chamar(Tela, "Atualiza_Item")
                 End Using
-                Itens = Ler("SELECT DS_CULTURA || ':' || CD_ITEM FROM TBL_MATERIAIS_AGROTOXICOS_CULTURAS ORDER BY DS_CULTURA")
+                Itens = Tela_Teste.Linhas("SELECT DS_CULTURA || ':' || CD_ITEM FROM TBL_MATERIAIS_AGROTOXICOS_CULTURAS ORDER BY DS_CULTURA").ToList()
             End Sub)
         Assert.Equal({"MILHO:1", "SOJA:2"}, Itens.ToArray())
     End Sub
@@ -142,7 +131,7 @@ Public Class Materiais_Etiquetas_Agrotoxicos_Tests
                     Using Tela As New frm_Materiais_Etiquetas
                         Chamar(Tela, "Importar_Produtos_Coletor", Arquivo)
                     End Using
-                    Linhas = Ler("SELECT CD_USUARIO || ':' || CAST(NR_QUANTIDADE AS INT) FROM TMP_MATERIAIS_ETIQUETAS ORDER BY CD_USUARIO")
+                    Linhas = Tela_Teste.Linhas("SELECT CD_USUARIO || ':' || CAST(NR_QUANTIDADE AS INT) FROM TMP_MATERIAIS_ETIQUETAS ORDER BY CD_USUARIO").ToList()
                 End Sub)
         Finally
             File.Delete(Arquivo)
@@ -165,7 +154,7 @@ Public Class Materiais_Etiquetas_Agrotoxicos_Tests
                     Achar(Of TextBox)(Tela, "txt_NFEntrada").Text = "7"
                     Chamar(Tela, "Get_NFEntrada")
                 End Using
-                Lotes = Ler("SELECT COALESCE(DS_LOTE, '(nulo)') FROM TMP_MATERIAIS_ETIQUETAS WHERE CD_NF_ENTRADA = 7")
+                Lotes = Tela_Teste.Linhas("SELECT COALESCE(DS_LOTE, '(nulo)') FROM TMP_MATERIAIS_ETIQUETAS WHERE CD_NF_ENTRADA = 7").ToList()
             End Sub)
         Assert.Equal({"(nulo)"}, Lotes.ToArray())
     End Sub

@@ -33,17 +33,6 @@ Public Class Materiais_Grupos_Tests
         Tela.GetType().GetField("TbPermissoes", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(Tela, Rs)
     End Sub
 
-    Private Function Linhas(Sql As String) As String()
-        Dim Lista As New List(Of String)
-        Dim Rs As ADODB.Recordset = ConexaoBd.CnBanco.Execute(Sql)
-        Do While Not Rs.EOF
-            Lista.Add(CStr(Rs.Fields(0).Value))
-            Rs.MoveNext()
-        Loop
-        Rs.Close()
-        Return Lista.ToArray()
-    End Function
-
     ''' <summary>
     ''' Exchange items 1, 2 and 3 of product 7, stored so that the table returns item 3 before item 1: deleting item 2
     ''' numbers the rest 1 and 2, each keeping its order.
@@ -67,7 +56,7 @@ Public Class Materiais_Grupos_Tests
                         Achar(Of ToolStrip)(Tela, "bar_Menu").Items.Find("btn_Excluir", True)(0).Enabled = True
                         Levantar(Tela, "OnKeyDown", New KeyEventArgs(Keys.F7))
                     End Using
-                    Itens = Linhas("SELECT CD_MATERIAL_TROCA || ':' || CD_ITEM FROM TBL_MATERIAIS_ITEM_TROCA ORDER BY CD_MATERIAL_TROCA")
+                    Itens = Tela_Teste.Linhas("SELECT CD_MATERIAL_TROCA || ':' || CD_ITEM FROM TBL_MATERIAIS_ITEM_TROCA ORDER BY CD_MATERIAL_TROCA")
                 Finally
                     Variaveis.Cd_Excluir = Tecla
                     Fechar_Banco()
@@ -99,7 +88,7 @@ Public Class Materiais_Grupos_Tests
                         Achar(Of ToolStrip)(Tela, "bar_Menu").Items.Find("btn_Excluir", True)(0).Enabled = True
                         Levantar(Tela, "OnKeyDown", New KeyEventArgs(Keys.F7))
                     End Using
-                    Itens = Linhas("SELECT CD_SUBGRUPO_ITEM || ':' || CD_ITEM FROM TBL_MATERIAIS_SUBGRUPO_REGRAS_VENDA ORDER BY CD_SUBGRUPO_ITEM")
+                    Itens = Tela_Teste.Linhas("SELECT CD_SUBGRUPO_ITEM || ':' || CD_ITEM FROM TBL_MATERIAIS_SUBGRUPO_REGRAS_VENDA ORDER BY CD_SUBGRUPO_ITEM")
                 Finally
                     Variaveis.Cd_Excluir = Tecla
                     Fechar_Banco()
@@ -138,7 +127,7 @@ Public Class Materiais_Grupos_Tests
                         Achar(Of ToolStrip)(Tela, "bar_Menu").Items.Find("btn_Editar", True)(0).Enabled = False
                         Levantar(Grade, "OnCellContentClick", New DataGridViewCellEventArgs(Grade.Columns("BTN_EXCLUIR_META").Index, 0))
                     End Using
-                    Restantes = Linhas("SELECT CD_META FROM " & Tabela)
+                    Restantes = Tela_Teste.Linhas("SELECT CD_META FROM " & Tabela)
                 Finally
                     Fechar_Banco()
                 End Try

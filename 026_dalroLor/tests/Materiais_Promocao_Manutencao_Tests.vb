@@ -27,17 +27,6 @@ Public Class Materiais_Promocao_Manutencao_Tests
         Tela_Teste.Definir_Principal(Nothing)
     End Sub
 
-    Private Shared Function Ler(Sql As String) As String()
-        Dim Linhas As New List(Of String)
-        Dim Rs As ADODB.Recordset = ConexaoBd.CnBanco.Execute(Sql)
-        Do While Not Rs.EOF
-            Linhas.Add(CStr(Rs.Fields(0).Value))
-            Rs.MoveNext()
-        Loop
-        Rs.Close()
-        Return Linhas.ToArray()
-    End Function
-
     ''' <summary>
     ''' Tier 3 of product (or subgroup) 5 was deleted; the table gives the other tiers back as they were written, not
     ''' by item. Excluir's renumbering makes them 1, 2, 3 in item order, each tier keeping its own quantity.
@@ -57,7 +46,7 @@ Public Class Materiais_Promocao_Manutencao_Tests
                         Achar(Of TextBox)(Tela, Campo).Text = "5"
                         Tipo.GetMethod("Atualiza_Item", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Tela, Nothing)
                     End Using
-                    Faixas = Ler("SELECT " & Chave & " || ':' || CD_ITEM || ':' || NR_QUANTIDADE FROM " & Tabela & " ORDER BY " & Chave & ", NR_QUANTIDADE")
+                    Faixas = Tela_Teste.Linhas("SELECT " & Chave & " || ':' || CD_ITEM || ':' || NR_QUANTIDADE FROM " & Tabela & " ORDER BY " & Chave & ", NR_QUANTIDADE")
                 Finally
                     Fechar_Banco()
                 End Try
@@ -141,7 +130,7 @@ Public Class Materiais_Promocao_Manutencao_Tests
                         Grade.Rows.Add(3, 0, 7)
                         Achar(Of ToolStrip)(Tela, "bar_Menu").Items("btn_Salvar").PerformClick()
                     End Using
-                    Valores = Ler("SELECT CD_MATERIAL || ':' || VL_MINIMO_VENDA FROM TBL_MATERIAIS ORDER BY CD_MATERIAL")
+                    Valores = Tela_Teste.Linhas("SELECT CD_MATERIAL || ':' || VL_MINIMO_VENDA FROM TBL_MATERIAIS ORDER BY CD_MATERIAL")
                 Finally
                     Fechar_Banco()
                 End Try
@@ -172,7 +161,7 @@ Public Class Materiais_Promocao_Manutencao_Tests
                         Achar(Of TextBox)(Tela, "txt_CodProduto_Final").Text = "10"
                         GetType(frm_Materiais_Manutencao).GetMethod("Importar_Produtos", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Tela, {Arquivo})
                     End Using
-                    Importados = Ler("SELECT CD_MATERIAL || ':' || VL_VENDA FROM TMP_MATERIAIS_MANUTENCAO")
+                    Importados = Tela_Teste.Linhas("SELECT CD_MATERIAL || ':' || VL_VENDA FROM TMP_MATERIAIS_MANUTENCAO")
                 Finally
                     Fechar_Banco()
                     IO.File.Delete(Arquivo)

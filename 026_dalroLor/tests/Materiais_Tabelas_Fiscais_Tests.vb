@@ -47,17 +47,6 @@ Public Class Materiais_Tabelas_Fiscais_Tests
         Return CType(Tela.GetType().GetProperty(Nome, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Tela), ToolStripItem)
     End Function
 
-    Private Shared Function Valores(Sql As String) As String()
-        Dim Lidos As New List(Of String)
-        Dim Rs As ADODB.Recordset = ConexaoBd.CnBanco.Execute(Sql)
-        Do While Not Rs.EOF
-            Lidos.Add(CStr(Rs.Fields(0).Value))
-            Rs.MoveNext()
-        Loop
-        Rs.Close()
-        Return Lidos.ToArray()
-    End Function
-
     ''' <summary>
     ''' A new service type shows the proposed code 3; before it is saved another user saves a type under 3.
     ''' Deleting the unsaved entry only drops it: the other user's type stays.
@@ -77,7 +66,7 @@ Public Class Materiais_Tabelas_Fiscais_Tests
                         ConexaoBd.CnBanco.Execute("INSERT INTO TBL_SERVICOS_LISTA_SERVICOS (CD_LISTA, DS_SERVICO_LISTA) VALUES (3, 'TREINAMENTO')")
                         Chamar(Tela, "Excluir")
                     End Using
-                    Restantes = Valores("SELECT DS_SERVICO_LISTA FROM TBL_SERVICOS_LISTA_SERVICOS ORDER BY CD_LISTA")
+                    Restantes = Tela_Teste.Linhas("SELECT DS_SERVICO_LISTA FROM TBL_SERVICOS_LISTA_SERVICOS ORDER BY CD_LISTA")
                 Finally
                     Fechar_Banco()
                 End Try
@@ -109,7 +98,7 @@ Public Class Materiais_Tabelas_Fiscais_Tests
                         Botao(Tela, "btn_Excluir").Enabled = True
                         Chamar(Tela, "Excluir")
                     End Using
-                    Restantes = Valores("SELECT CD_ID FROM TBL_MATERIAIS_ICMS_EMPRESA_FILIAL ORDER BY CD_ID")
+                    Restantes = Tela_Teste.Linhas("SELECT CD_ID FROM TBL_MATERIAIS_ICMS_EMPRESA_FILIAL ORDER BY CD_ID")
                 Finally
                     Fechar_Banco()
                 End Try
@@ -140,7 +129,7 @@ Public Class Materiais_Tabelas_Fiscais_Tests
                         Botao(Tela, "btn_Excluir").Enabled = True
                         Chamar(Tela, "Excluir")
                     End Using
-                    Itens = Valores("SELECT CD_ID || ':' || CD_ITEM FROM TBL_MATERIAIS_CME_EMPRESA ORDER BY CD_ID")
+                    Itens = Tela_Teste.Linhas("SELECT CD_ID || ':' || CD_ITEM FROM TBL_MATERIAIS_CME_EMPRESA ORDER BY CD_ID")
                 Finally
                     Fechar_Banco()
                 End Try

@@ -84,6 +84,18 @@ Friend Module Tela_Teste
         Return CType(Tela.Controls.Find(Nome, True)(0), T)
     End Function
 
+    ''' <summary>The first column of each row that Sql gives on the open connection, as text.</summary>
+    Public Function Linhas(Sql As String) As String()
+        Dim Lidas As New List(Of String)
+        Dim Rs As ADODB.Recordset = ConexaoBd.CnBanco.Execute(Sql)
+        Do While Not Rs.EOF
+            Lidas.Add(CStr(Rs.Fields(0).Value))
+            Rs.MoveNext()
+        Loop
+        Rs.Close()
+        Return Lidas.ToArray()
+    End Function
+
     ''' <summary>
     ''' Hands every command of an open connection through Traducao before PostgreSQL runs it: the program writes
     ''' SQL Server's dialect (the " WITH (NOLOCK)" hint Abrir_RecordSet adds, dbo-qualified names, @@IDENTITY).
