@@ -23,13 +23,14 @@ Public Class frm_Message_Box
 
         'Set focus
         If notFocus Then
-            newMessageBox.lbl_Mensagem.Focus()
+            newMessageBox.ActiveControl = newMessageBox.lbl_Mensagem
         Else
-            newMessageBox.btn_Ok.Focus()
+            newMessageBox.ActiveControl = newMessageBox.btn_Ok
         End If
 
         'Show the MessageBox
         newMessageBox.ShowDialog()
+        newMessageBox.Dispose()
 
     End Function
 
