@@ -71,10 +71,9 @@ Partial Public Class frm_Montagem_Cargas
                 Thefilter = Thefilter & " AND (CD_STATUS = " & txt_Status.Text & ")"
             End If
 
-            ' Only the end date is tested. The start box must then hold a date too, or CDate
-            ' throws and the search stops in the handler. The same rule holds for the other date
-            ' ranges.
-            If IsDate(txt_DtFim.Text) Then
+            ' Both dates of each range are tested, so an empty or invalid start box leaves that
+            ' range unused.
+            If IsDate(txt_DtInicio.Text) AndAlso IsDate(txt_DtFim.Text) Then
                 Thefilter = Thefilter & " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & Format$(CDate(txt_DtInicio.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format$(CDate(txt_DtFim.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
@@ -98,16 +97,16 @@ Partial Public Class frm_Montagem_Cargas
                 Thefilter_Itens = Thefilter_Itens & " AND (CD_CLIENTE = " & txt_Entidade.Text & ")"
             End If
 
-            If IsDate(txt_DtEmissao_Final.Text) Then
+            If IsDate(txt_DtEmissao_Inicial.Text) AndAlso IsDate(txt_DtEmissao_Final.Text) Then
                 Thefilter_Itens = Thefilter_Itens & " AND (DT_EMISSAO_NF BETWEEN CONVERT(DATETIME, '" & Format$(CDate(txt_DtEmissao_Inicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format$(CDate(txt_DtEmissao_Final.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
             ' The load issue-date range is also applied to the invoice issue date of the items.
-            If IsDate(txt_DtFim.Text) Then
+            If IsDate(txt_DtInicio.Text) AndAlso IsDate(txt_DtFim.Text) Then
                 Thefilter_Itens = Thefilter_Itens & " AND (DT_EMISSAO_NF BETWEEN CONVERT(DATETIME, '" & Format$(CDate(txt_DtInicio.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format$(CDate(txt_DtFim.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
-            If IsDate(txtDtCarregamentoFinal.Text) Then
+            If IsDate(txtDtCarregamentoInicio.Text) AndAlso IsDate(txtDtCarregamentoFinal.Text) Then
                 Thefilter_Itens = Thefilter_Itens & " AND (DT_CARREGAMENTO BETWEEN CONVERT(DATETIME, '" & Format$(CDate(txtDtCarregamentoInicio.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format$(CDate(txtDtCarregamentoFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
