@@ -4,6 +4,8 @@ Imports System.Text
 Partial Public Class frm_Montagem_Cargas
     Inherits System.Windows.Forms.Form
 
+    Private Relatorio_Em_Execucao As Boolean
+
 #Region "Relatorio - Imprimir"
     ''' <summary>
     ''' Rebuilds this user's load report work tables from the selected grid rows, then opens the
@@ -12,6 +14,9 @@ Partial Public Class frm_Montagem_Cargas
     ''' a copy that fails partway opens no report.
     ''' </summary>
     Private Sub Relatorio(ByVal Comando As Long)
+
+        If Relatorio_Em_Execucao Then Exit Sub
+        Relatorio_Em_Execucao = True
 
         Try
 
@@ -429,6 +434,10 @@ Partial Public Class frm_Montagem_Cargas
         Catch ex As Exception
 
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+
+        Finally
+
+            Relatorio_Em_Execucao = False
 
         End Try
 
