@@ -279,6 +279,7 @@ Partial Public Class frm_Montagem_Cargas
                     .CursorLocation = ADODB.CursorLocationEnum.adUseClient
                     Sql = "SELECT DS_ROTA FROM DBO.TBL_ROTAS WHERE CD_ROTA = " & txt_Rota.Text
                     Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, RsReg, Sql)
+                    Try
                     Sql = String.Empty
                     ' An unknown code cancels the move and keeps the previous description in the
                     ' label.
@@ -289,7 +290,9 @@ Partial Public Class frm_Montagem_Cargas
                         lbl_Rota.Text = .Fields("DS_ROTA").Value
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Rota, "", ErrorIconAlignment.MiddleLeft)
                     End If
-                    .Close()
+                    Finally
+                        .Close()
+                    End Try
                     RsReg = Nothing
                 End With
             Else
@@ -360,6 +363,7 @@ Partial Public Class frm_Montagem_Cargas
                     .CursorLocation = ADODB.CursorLocationEnum.adUseClient
                     Sql = "SELECT DS_ENTIDADE FROM DBO.TBL_ENTIDADES WHERE CD_ENTIDADE = " & txt_Entidade.Text
                     Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, RsReg, Sql)
+                    Try
                     Sql = String.Empty
                     ' An unknown code cancels the move and keeps the previous description in the
                     ' label.
@@ -370,7 +374,9 @@ Partial Public Class frm_Montagem_Cargas
                         lbl_Entidade.Text = .Fields("DS_ENTIDADE").Value
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Entidade, "", ErrorIconAlignment.MiddleLeft)
                     End If
-                    .Close()
+                    Finally
+                        .Close()
+                    End Try
                     RsReg = Nothing
                 End With
             Else
