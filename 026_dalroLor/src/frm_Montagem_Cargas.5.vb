@@ -11,7 +11,7 @@ Partial Public Class frm_Montagem_Cargas
 
                 ' The error mark goes only on the final box and e.Cancel is not set, so focus can
                 ' leave with an inverted range still shown.
-                If CDate(txt_DtEmissao_Final.Text) < CDate(txt_DtEmissao_Inicial.Text) Then
+                If IsDate(txt_DtEmissao_Inicial.Text) AndAlso CDate(txt_DtEmissao_Final.Text) < CDate(txt_DtEmissao_Inicial.Text) Then
                     Provider_Erro(frm_Principal.ErrorProvider, txt_DtEmissao_Final, "A Data de Emissão Final deve ser Maior que a Data de Emissão Inicial.", ErrorIconAlignment.MiddleLeft)
                 Else
                     ' A valid order clears the marks on both boxes, because the range rule
@@ -319,6 +319,7 @@ Partial Public Class frm_Montagem_Cargas
                     Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, Rst_Rs, Qry)
                     Qry = String.Empty
                     If .RecordCount = 0 Then
+                        lbl_Status.Text = ""
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Status, "Nenhum Status com este Código", ErrorIconAlignment.MiddleLeft)
                     Else
                         lbl_Status.Text = .Fields("DS_STATUS").Value
