@@ -120,6 +120,7 @@ Partial Public Class frm_Montagem_Cargas_Detalhamento
     End Sub
 
     Private Sub dgv_Pesquisa_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Pesquisa.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros
         If DirectCast(sender, DataGridView).CurrentCell.OwningColumn.Name = "NR_SEQUENCIA" Then
             AddHandler e.Control.KeyPress, AddressOf Grid_Numeros
         End If
