@@ -63,9 +63,9 @@ Partial Public Class frm_Montagem_Cargas_Detalhamento
             ' CD_VENDEDOR IN (12,15). If any part is not numeric, the whole salesperson filter is
             ' dropped.
             If (IsNumeric(txt_Vendedor.Text) = True OrElse String.IsNullOrEmpty(txt_Vendedor.Text) = False) AndAlso txt_Vendedor.Text.Split(";"c).All(Function(sVendedor) IsNumeric(sVendedor)) Then Filtro_Pedidos = Filtro_Pedidos & " AND (CD_VENDEDOR IN (" & String.Join(",", txt_Vendedor.Text.Split(";"c).Select(Function(sVendedor) Numero_Sql(sVendedor))) & "))"
-            ' Only the end date is tested. The start date is then converted too, so an invalid
-            ' start date with a valid end date raises an exception.
-            If IsDate(txt_DtFim.Text) = True Then
+            ' Both dates are tested; the period filter is applied only when the start and end
+            ' dates are both valid.
+            If IsDate(txt_DtInicio.Text) = True AndAlso IsDate(txt_DtFim.Text) = True Then
                 _Filtro_Faturamento = _Filtro_Faturamento & " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicio.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtFim.Text), "yyyy-MM-dd") & "', 102))"
                 _Filtro_Emitidas = _Filtro_Emitidas & " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicio.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtFim.Text), "yyyy-MM-dd") & "', 102))"
                 Filtro_Pedidos = Filtro_Pedidos & " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicio.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtFim.Text), "yyyy-MM-dd") & "', 102))"
