@@ -98,6 +98,8 @@ Partial Public Class frm_Montagem_Cargas_Detalhamento
 
             Bs_Pesquisa.MoveFirst()
 
+            frm_Principal.st_Status.Text = "Pronto."
+
         Catch Exc As Exception
             ' The message includes the method name so the logged error identifies which load
             ' failed.
