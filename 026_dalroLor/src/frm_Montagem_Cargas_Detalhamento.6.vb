@@ -5,6 +5,7 @@ Partial Public Class frm_Montagem_Cargas_Detalhamento
 
     Private Sub Gravar_Carga()
 
+        Dim Rs As ADODB.Recordset = Nothing
 
         Try
             ' Leaves only when both grids are empty. With either one filled, the load header is
@@ -40,7 +41,7 @@ Partial Public Class frm_Montagem_Cargas_Detalhamento
             Dim I As Integer = 0
             ' Read once, so the load and all its link rows carry the same update timestamp.
             Dim Dt_Atualizar_Registro As String = Busca_DataHora_Servidor(4)
-            Dim Rs As New ADODB.Recordset
+            Rs = New ADODB.Recordset
             Dim x_gerou As Boolean
 
 
@@ -345,6 +346,11 @@ Partial Public Class frm_Montagem_Cargas_Detalhamento
         Catch ex As Exception
             ' The method name is appended so the reported message shows where it came from.
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+        Finally
+            If Rs IsNot Nothing AndAlso Rs.State = 1 Then
+                If Not Rs.BOF AndAlso Not Rs.EOF Then Rs.CancelUpdate()
+                Rs.Close()
+            End If
         End Try
 
     End Sub
