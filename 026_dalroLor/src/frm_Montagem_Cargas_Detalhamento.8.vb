@@ -49,11 +49,11 @@ Partial Public Class frm_Montagem_Cargas_Detalhamento
             If Ds_Configuracoes_Padrao_Sistema.Tables.Count > 0 Then
                 If Ds_Configuracoes_Padrao_Sistema.Tables(0).Rows.Count > 0 Then
                     Try
-                        ' Both assignments share this inner Try. A failure on the filter index
-                        ' also skips reading X_VALIDAR_CLIENTES_FILIAL, and loading carries on
-                        ' without either.
-                        cmb_Filtrar_Dados.SelectedIndex = Ds_Configuracoes_Padrao_Sistema.Tables(0).Rows(0)("NR_FILTRO_PADRAO_MONTAGEM_CARGA").ToString()
+                        ' Both assignments share this inner Try. X_VALIDAR_CLIENTES_FILIAL is read
+                        ' first, so a failure on the filter index leaves it set and loading
+                        ' carries on.
                         validarFiliaisCarteiraPagamento = Ds_Configuracoes_Padrao_Sistema.Tables(0).Rows(0)("X_VALIDAR_CLIENTES_FILIAL")
+                        cmb_Filtrar_Dados.SelectedIndex = Ds_Configuracoes_Padrao_Sistema.Tables(0).Rows(0)("NR_FILTRO_PADRAO_MONTAGEM_CARGA").ToString()
                     Catch ex As Exception
                     End Try
                 End If
@@ -300,10 +300,10 @@ Partial Public Class frm_Montagem_Cargas_Detalhamento
                     Else
                         lbl_Veiculo.Text = .Fields("DS_VEICULO").Value
 
-                        ' A null NR_PESO_BRUTO makes CDbl throw. The catch reports it, and the
-                        ' label keeps the plain description set just above. A weight of 1500 gives
+                        ' A null NR_PESO_BRUTO adds nothing, and the label keeps the plain
+                        ' description set just above. A weight of 1500 gives
                         ' "DESC [ Peso Bruto - 1500 ]", and zero or negative weights add nothing.
-                        If CDbl(.Fields("NR_PESO_BRUTO").Value) > 0 Then
+                        If Not IsDBNull(.Fields("NR_PESO_BRUTO").Value) AndAlso CDbl(.Fields("NR_PESO_BRUTO").Value) > 0 Then
                             lbl_Veiculo.Text = lbl_Veiculo.Text & " [ Peso Bruto - " & .Fields("NR_PESO_BRUTO").Value & " ]"
                         End If
 
