@@ -30,6 +30,7 @@ Partial Public Class frm_Montagem_Cargas_Detalhamento
                     Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, 0, Reg_Rota, sQuery)
                     sQuery = String.Empty
 
+                    Try
                     If .RecordCount = 0 Then
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_Rota, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
@@ -43,7 +44,9 @@ Partial Public Class frm_Montagem_Cargas_Detalhamento
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_Rota, "", ErrorIconAlignment.MiddleLeft)
 
                     End If
-                    .Close()
+                    Finally
+                        .Close()
+                    End Try
                     Reg_Rota = Nothing
                 End With
             Else
@@ -268,6 +271,23 @@ Partial Public Class frm_Montagem_Cargas_Detalhamento
 
                     ' The grid is reloaded so CurrentRow no longer points at the deleted document.
                     Call Carrega_Grid_Cargas()
+
+                    Dim X_Entrega_Completa_Remocao As Boolean = True
+                    For i As Integer = 0 To dgv_Carga.RowCount - 1
+                        If dgv_Carga.Rows(i).Cells("BTN_ENTREGUE").Value = "Entregar" Then X_Entrega_Completa_Remocao = False
+                    Next
+                    ' A load left without documents keeps its status.
+                    If dgv_Carga.RowCount > 0 Then
+                        Dim Cmd_Status As New ADODB.Command
+                        With Cmd_Status
+                            .ActiveConnection = CnBanco
+                            .CommandType = ADODB.CommandTypeEnum.adCmdText
+                            .CommandText = "UPDATE DBO.TBL_CARGAS SET CD_STATUS = ? WHERE CD_CARGA = ?"
+                            .Parameters.Append(.CreateParameter("CD_STATUS", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, 0, If(X_Entrega_Completa_Remocao, 2, 1)))
+                            .Parameters.Append(.CreateParameter("CD_CARGA", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, 0, CInt(lbl_Codigo_Carga.Text)))
+                            .Execute()
+                        End With
+                    End If
 
                 ElseIf dgv_Carga.Columns.Item(e.ColumnIndex).Name = "BTN_ENTREGUE" Then
 
