@@ -27,6 +27,7 @@ Public Class frm_Montagem_Cargas_Detalhamento_Manifesto_Carga
     End Sub
 
     Private Sub cmd_Confirmar_Click(sender As System.Object, e As System.EventArgs) Handles btn_Confirmar.Click
+        Dim bTransacao As Boolean = False
         Try
 
             Call Busca_Campo_Tabela(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, "NR_TELA_PREVENDA_ABRIR", "TBL_CONFIGURACOES_PDV_PRE_VENDA", " CD_FILIAL = " & Codigo_Filial, "", "")
@@ -212,6 +213,9 @@ Public Class frm_Montagem_Cargas_Detalhamento_Manifesto_Carga
 
                 If Rst_MDFe.RecordCount > 0 Then
                     If Not IsDBNull(Rst_MDFe("CD_VEICULO").Value) Then
+                        CnBanco.BeginTrans()
+                        bTransacao = True
+
                         Dim Rst_Transportes_Manifesto_Carga As New ADODB.RecordsetClass
 
                         With Rst_Transportes_Manifesto_Carga
@@ -253,7 +257,7 @@ Public Class frm_Montagem_Cargas_Detalhamento_Manifesto_Carga
                             .Fields("CD_MOTORISTA").Value = txt_Motorista.Text
                             .Fields("VL_CARGA").Value = Replace(CStr(CDbl(nValor)), ",", ".")
                             .Fields("NR_PESO_BRUTO_TOTAL").Value = Replace(CStr(CDbl(nPeso)), ",", ".")
-                            .Fields("DS_OBS").Value = "'" + "Manifesto de Carga Gerado a Partir da Carga Nro.: " + CStr(Codigo_Pesquisado) + "'"
+                            .Fields("DS_OBS").Value = "Manifesto de Carga Gerado a Partir da Carga Nro.: " + CStr(Codigo_Pesquisado)
 
                             .Update()
                         End With
@@ -261,6 +265,7 @@ Public Class frm_Montagem_Cargas_Detalhamento_Manifesto_Carga
                         Rst_Transportes_Manifesto_Carga.Close()
                     Else
                         MsgBox("Veículo Não Informado." + vbCrLf + "É Necessário Informar o Veículo no" + vbCrLf + "Cadastro da Carga Para Gerar Manifesto.", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "MIVORIO EMPRESARIAL")
+                        Rst_MDFe.Close()
                         Me.Close()
                         Exit Sub
                     End If
@@ -388,11 +393,17 @@ Public Class frm_Montagem_Cargas_Detalhamento_Manifesto_Carga
                 Rst_MDFe_NMF.Close()
                 Rst_MDFe_NMF = Nothing
 
+                If bTransacao Then
+                    CnBanco.CommitTrans()
+                    bTransacao = False
+                End If
+
                 Me.Close()
             End With
 
             MsgBox("Manisfesto de Carga Nr.: " & nMDFe & " Gerado com Sucesso!", MsgBoxStyle.Information, My.Application.Info.Title)
         Catch ex As Exception
+            If bTransacao Then Transacao_Cancelar(Me)
             Call Trata_Erros(ex.Message + vbCrLf + "Natureza do Evento: " + System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -449,9 +460,11 @@ Public Class frm_Montagem_Cargas_Detalhamento_Manifesto_Carga
 
                     Sql = "SELECT CD_SINTEGRA, DS_SERIE, DS_ESPECIE_NF, X_DIGITACAO_RETROATIVA " & _
                           "FROM DBO.TBL_EMPRESAS_FILIAIS_SERIE_NOTAS " & _
-                          "WHERE (CD_SERIE > 0) AND (CD_EMPRESA = " & Codigo_Empresa & ") AND (DS_ESPECIE_NF = 'MDF' OR DS_ESPECIE_NF = 'MDFE')"
+                          "WHERE (CD_SERIE > 0) AND (CD_SERIE = ?) AND (CD_EMPRESA = " & Codigo_Empresa & ") AND (DS_ESPECIE_NF = 'MDF' OR DS_ESPECIE_NF = 'MDFE')"
 
-                    Rst_Filial_Serie_NF.Open(Sql, , CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockReadOnly)
+                    Dim Cmd_Serie As New ADODB.Command With {.ActiveConnection = CnBanco, .CommandText = Sql}
+                    Cmd_Serie.Parameters.Append(Cmd_Serie.CreateParameter("", DataTypeEnum.adBigInt, ParameterDirectionEnum.adParamInput, 0, CLng(txt_SerieNF.Text)))
+                    Rst_Filial_Serie_NF.Open(Cmd_Serie, , CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockReadOnly)
 
                     Sql = vbNullString
 
