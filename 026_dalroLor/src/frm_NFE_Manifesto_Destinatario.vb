@@ -241,6 +241,7 @@ Public Class frm_NFE_Manifesto_Destinatario
                 Linha_Atual -= 1
                 ' Renumbers the remaining items of the key so they stay 1..n after the delete.
                 Atualiza_Item()
+                Carrega_Grid_Itens()
             Else
                 If MsgBox("Cancelar Cadastro?", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = MsgBoxResult.No Then Exit Sub
             End If
@@ -294,7 +295,7 @@ Public Class frm_NFE_Manifesto_Destinatario
                     .AddNew()
                     .Fields("CD_USUARIO").Value = Codigo_Usuario
                     ' Item numbers are counted per NF-e key, not across the whole table.
-                    ed_Item.Text = CStr(Busca_MaxItem("CD_ITEM", "TBL_NFE_MANIFESTO_DESTINATARIO", "NR_CHAVE_NFE = '" & Replace(Nr_Chave, "'", "''") & "'"))
+                    ed_Item.Text = CStr(Busca_MaxItem("CD_ITEM", "TBL_NFE_MANIFESTO_DESTINATARIO", "NR_CHAVE_NFE = '" & Replace(txt_NFE.Text, "'", "''") & "'"))
                 End If
                 .Fields("CD_FILIAL").Value = Codigo_Filial
                 .Fields("CD_EMPRESA").Value = Codigo_Empresa
@@ -340,7 +341,7 @@ Public Class frm_NFE_Manifesto_Destinatario
         Catch ex As Exception
             ' Discards the pending AddNew or edits so the next Gravar does not start on a
             ' half-filled row.
-            TbPre_VendaItens.CancelUpdate()
+            If TbPre_VendaItens.State = 1 AndAlso Not TbPre_VendaItens.BOF AndAlso Not TbPre_VendaItens.EOF Then TbPre_VendaItens.CancelUpdate()
             Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name.ToString(), Me.Name, Nothing)
         End Try
     End Sub
@@ -351,7 +352,7 @@ Public Class frm_NFE_Manifesto_Destinatario
     ''' </summary>
     Private Sub Localizar()
         Try
-            ' Zero means nothing to find. txt_NFE Validating passes -1 to get past this guard.
+            ' Zero means nothing to find.
             If Codigo_Pesquisado = 0 Then Exit Sub
             Procedures.Type_Cast(Me)
             frm_Principal.st_Status.Text = "Aguarde... Buscando Registro."
@@ -698,9 +699,10 @@ Public Class frm_NFE_Manifesto_Destinatario
         Try
             Select Case frm_Nome
                 Case "CHAMOU_CADASTRO"
-                    ' When opened from a registration screen with a code, the record is loaded
-                    ' directly. Header alignment, grid load and maximize are skipped.
+                    ' When opened from a registration screen with a code, the header is aligned
+                    ' and the record is loaded directly. Maximize is skipped.
                     If Codigo_Pesquisado > 0 Then
+                        Alinha_Header()
                         Localizar()
                         Exit Sub
                     End If
@@ -975,7 +977,7 @@ Public Class frm_NFE_Manifesto_Destinatario
                                                                                                                     "SEL_NFE_LAYOUT", "DS_LAYOUT = 'MDe'", "", "") & ".xsd", 7) Then
                     ' When the schema check fails, the rejected XML is still stored against this
                     ' record. The routine then stops before asking to transmit.
-                    objNfe.Grava_XML_DataBase(CLng(lbl_ID.Text), frm_Notas_Faturamento.ed_NFE.Text, My.Application.Info.DirectoryPath & "\MDe\Validacao\ID" & Mid(cmb_Evento.Text, 1, 6) & Strid & ".xml", 7)
+                    objNfe.Grava_XML_DataBase(CLng(lbl_ID.Text), txt_NFE.Text, My.Application.Info.DirectoryPath & "\MDe\Validacao\ID" & Mid(cmb_Evento.Text, 1, 6) & Strid & ".xml", 7)
                     Procedures.Loading_Fim(False)
                     Exit Sub
                 End If
@@ -995,7 +997,7 @@ Public Class frm_NFE_Manifesto_Destinatario
                     Procedures.Loading_Fim(False)
                     Exit Sub
                 Else
-                    objNfe.Grava_XML_DataBase(CLng(lbl_ID.Text), frm_Notas_Faturamento.ed_NFE.Text, My.Application.Info.DirectoryPath & "\MDe\Assinadas\ID" & Mid(cmb_Evento.Text, 1, 6) & Strid & ".xml", 7)
+                    objNfe.Grava_XML_DataBase(CLng(lbl_ID.Text), txt_NFE.Text, My.Application.Info.DirectoryPath & "\MDe\Assinadas\ID" & Mid(cmb_Evento.Text, 1, 6) & Strid & ".xml", 7)
                     ' Only a signed file that passed the schema is saved and sent to the
                     ' MDeRecepcao address.
                     objNfe.WS_EnviarMDE(Variaveis.Ds_Nome_Certificado, objNfe.WS_Endereco("MDeRecepcao", Nothing, 0), Strid, Mid(cmb_Evento.Text, 1, 6), 1)
@@ -1060,9 +1062,10 @@ Public Class frm_NFE_Manifesto_Destinatario
                     Exit Sub
                 End If
                 Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_NFE, "", ErrorIconAlignment.MiddleLeft)
-                ' -1 passes the zero guard in Localizar.
-                Codigo_Pesquisado = -1
-                Localizar()
+                ' The grid is reloaded for the typed key, keeping the screen as entered.
+                Nr_Chave = txt_NFE.Text
+                Linha_Atual = 0
+                Carrega_Grid_Itens()
             End If
         End If
     End Sub
