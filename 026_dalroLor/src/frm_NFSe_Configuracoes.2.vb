@@ -179,6 +179,8 @@ Partial Public Class frm_NFSe_Configuracoes
 
             End With
 
+            Loading_Fim(False)
+
             'Variaveis para controle de Alterações
             If Me.ActiveControl IsNot Nothing Then
                 'Carrega a Variavel txt_DescCampo para o Log de Dados
