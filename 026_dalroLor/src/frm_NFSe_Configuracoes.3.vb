@@ -112,7 +112,7 @@ Partial Public Class frm_NFSe_Configuracoes
             cmbNaturezaOperacao.Items.Add("3 - Isenção")
             cmbNaturezaOperacao.Items.Add("4 - Imune")
             cmbNaturezaOperacao.Items.Add("5 - Processo Judicial")
-            cmbNaturezaOperacao.Items.Add("5 - Processo Judicial")
+            cmbNaturezaOperacao.Items.Add("6 - Processo Administrativo")
             cmbNaturezaOperacao.SelectedIndex = -1
 
             pnl_NRRegimeApuracao.Visible = False
@@ -350,6 +350,7 @@ Partial Public Class frm_NFSe_Configuracoes
                     st_Sql = String.Empty
 
                     If Sq_Filial.RecordCount = 0 Then
+                        lbl_Filial.Text = ""
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Filial, "Nenhuma Filial com este Código", ErrorIconAlignment.MiddleLeft)
                         ' Only an unknown branch code keeps focus in the field. An empty or
                         ' non-numeric code shows the error but lets focus leave.
