@@ -76,9 +76,9 @@ Partial Public Class frm_NFSe_Configuracoes
                     Procedures.Provider_Erro(My.Forms.frm_Principal.ErrorProvider, txtSenhaCertificado, "A senha do certificado é obrigatório utilizando API Mivorio DocFiscais.", ErrorIconAlignment.MiddleLeft)
                     Exit Sub
                 End If
-                ' Clear removes every error on the main form's shared ErrorProvider, not only the
-                ' one set for this box.
-                My.Forms.frm_Principal.ErrorProvider.Clear()
+                ' Only the error set for this box is removed from the main form's shared
+                ' ErrorProvider.
+                My.Forms.frm_Principal.ErrorProvider.SetError(txtSenhaCertificado, "")
             Case Else
                 Exit Sub
         End Select
@@ -124,8 +124,10 @@ Partial Public Class frm_NFSe_Configuracoes
             ' The stored version must match the "Descricao (Id)" text exactly. Otherwise
             ' FindStringExact returns -1 and nothing is selected.
             cmbVersaoNFSe.SelectedIndex = cmbVersaoNFSe.FindStringExact(CStr(TbNFeConfiguracoes.Fields("NR_VERSAO_SOFTWARE_NFSE").Value))
+            Return True
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Api Mivorio DocFiscais")
+            Return False
         End Try
     End Function
 
@@ -160,8 +162,10 @@ Partial Public Class frm_NFSe_Configuracoes
 
             inscricaoFederal = certificadoServico.ObterInscricaoFederal(_certificadoDigital)
             _apiTalsaRo.AtualizarDadosConfiguracaoNfse(cliente, inscricaoFederal)
+            Return True
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Api Mivorio DocFiscais")
+            Return False
         End Try
     End Function
 
