@@ -316,7 +316,7 @@ Partial Public Class frm_NFSe_WebServices
         Catch Erro As Exception
             ' Discards the pending AddNew or edit so the recordset does not stay in edit mode
             ' after a failed save.
-            TbNFeConfiguracoes.CancelUpdate()
+            If TbNFeConfiguracoes.State = 1 AndAlso Not TbNFeConfiguracoes.BOF AndAlso Not TbNFeConfiguracoes.EOF Then TbNFeConfiguracoes.CancelUpdate()
             Trata_Erros(Erro.Message + vbNewLine + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
