@@ -63,7 +63,7 @@ Partial Public Class frm_NFe_Configuracoes
                 ' The environment is stored as the combo index plus 1, so the first item saves 1
                 ' and the second saves 2. Localizar subtracts 1 when reading it back.
                 .Fields("NR_AMBIENTE").Value = cmb_ImprimirBoleto.SelectedIndex + 1
-                .Fields("X_RECEPCAO_NFE_EVENTOS").Value = 1
+                .Fields("X_RECEPCAO_NFE_EVENTOS").Value = cmb_Recepcao_Eventos.SelectedIndex
                 .Fields("DS_VERSAO_SCHEMA").Value = cmb_Versao.Text
                 ' This is stored as the raw combo index, with no offset, and read back the same
                 ' way in Localizar.
@@ -92,7 +92,7 @@ Partial Public Class frm_NFe_Configuracoes
 
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
-            TbNFeConfiguracoes.CancelUpdate()
+            If TbNFeConfiguracoes.State = 1 Then TbNFeConfiguracoes.CancelUpdate()
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
