@@ -305,6 +305,7 @@ Partial Public Class frm_NFe_Configuracoes
                         Sql = String.Empty
 
                         If .RecordCount = 0 Then
+                            lbl_Filial.Text = ""
                             Provider_Erro(frm_Principal.ErrorProvider, txt_Filial, "Nenhuma Filial com este Código", ErrorIconAlignment.MiddleLeft)
                             ' Only an unknown code cancels validation and holds focus in the
                             ' field; an empty or non-numeric entry only sets the error marker.
