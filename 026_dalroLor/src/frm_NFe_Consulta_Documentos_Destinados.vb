@@ -267,12 +267,12 @@ Public Class frm_NFe_Consulta_Documentos_Destinados
                 Next
 
                 ' This runs only when at least one document was unzipped. It reloads DS_NSU from
-                ' the configuration table, filtered by branch alone, so the box shows the value
+                ' the configuration table, filtered by company and branch, so the box shows the value
                 ' stored there after the service call.
                 txt_NrUltimo_NSU.Text = Funcoes.Busca_Campo_Tabela(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name,
                                                                    "DS_NSU",
                                                                    "TBL_NFE_CONFIGURACOES",
-                                                                   "CD_FILIAL = " & Variaveis.Codigo_Filial, "", "")
+                                                                   "CD_EMPRESA = " & Variaveis.Codigo_Empresa & " AND CD_FILIAL = " & Variaveis.Codigo_Filial, "", "")
 
             End If
 
@@ -283,6 +283,8 @@ Public Class frm_NFe_Consulta_Documentos_Destinados
             Carregar_Grid()
 
             Formata_Campos()
+
+            Loading_Fim(False)
 
         Catch ex As Exception
             Trata_Erros(ex.Message + vbNewLine & "Natureza do Evento: " + System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
@@ -303,9 +305,9 @@ Public Class frm_NFe_Consulta_Documentos_Destinados
             End If
 
             If dgv_Pesquisa.RowCount > 0 Then
-                lbl_VlTotal.Text = DataSource_Grid(0).VL_TOTAL_GERAL
-                lbl_VlTotal_Saida.Text = DataSource_Grid(0).VL_TOTAL_SAIDA
-                lbl_VlTotal_Entrada.Text = DataSource_Grid(0).VL_TOTAL_ENTRADA
+                lbl_VlTotal.Text = CStr(DataSource_Grid.Sum(Function(d) CDbl(d.VL_TOTAL_GERAL)))
+                lbl_VlTotal_Saida.Text = CStr(DataSource_Grid.Sum(Function(d) CDbl(d.VL_TOTAL_SAIDA)))
+                lbl_VlTotal_Entrada.Text = CStr(DataSource_Grid.Sum(Function(d) CDbl(d.VL_TOTAL_ENTRADA)))
             End If
 
         Catch ex As Exception
@@ -495,12 +497,12 @@ Public Class frm_NFe_Consulta_Documentos_Destinados
             ' The cases are positions in the designer's Columns collection, not display positions.
             ' Dragging columns does not change them, but adding or removing a designer column
             ' does. Cases 11 to 13 are IM_DOWNLOAD, IM_MANIFESTO and IM_IMPORTAR. Any error in
-            ' this handler is swallowed by the empty Catch.
+            ' this handler is reported through Trata_Erros.
             Select Case e.ColumnIndex
                 Case 2
                     Variaveis.frm_Nome = Me.Name
-                    ' Clipboard.SetText raises an error on a null or empty key; the empty Catch
-                    ' then ends the click quietly.
+                    ' Clipboard.SetText raises an error on a null or empty key; the Catch
+                    ' then reports it.
                     Clipboard.SetText(dgv_Pesquisa.CurrentRow.Cells("chNFe").Value)
                     Centra_Pesquisa(frm_Nfe_Consulta, "", False, False)
                 Case 11
@@ -519,11 +521,11 @@ Public Class frm_NFe_Consulta_Documentos_Destinados
 
             End Select
         Catch ex As Exception
-
+            Trata_Erros(ex.Message + vbNewLine & "Natureza do Evento: " + System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
     Private Sub dgv_Pesquisa_CellMouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dgv_Pesquisa.CellMouseMove
-        If e.ColumnIndex = 2 Or e.ColumnIndex = 12 Or e.ColumnIndex = 13 Or e.ColumnIndex = 14 Then
+        If e.ColumnIndex = 2 Or e.ColumnIndex = 11 Or e.ColumnIndex = 12 Or e.ColumnIndex = 13 Then
             Me.Cursor = Cursors.Hand
         Else
             Me.Cursor = Cursors.Default
@@ -946,9 +948,9 @@ Public Class frm_NFe_Consulta_Documentos_Destinados
                     End If
                 Case "vNF"
                     If currentSortOrder = SortOrder.Ascending Then
-                        returnValue = x.vNF.CompareTo(y.vNF)
+                        returnValue = Val(x.vNF).CompareTo(Val(y.vNF))
                     Else
-                        returnValue = y.vNF.CompareTo(x.vNF)
+                        returnValue = Val(y.vNF).CompareTo(Val(x.vNF))
                     End If
                 Case "CNPJ"
                     If currentSortOrder = SortOrder.Ascending Then
@@ -970,9 +972,9 @@ Public Class frm_NFe_Consulta_Documentos_Destinados
                     End If
                 Case Else
                     If currentSortOrder = SortOrder.Ascending Then
-                        returnValue = x.dEmi.CompareTo(y.dEmi)
+                        returnValue = Date.ParseExact(x.dEmi, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture).CompareTo(Date.ParseExact(y.dEmi, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture))
                     Else
-                        returnValue = y.dEmi.CompareTo(x.dEmi)
+                        returnValue = Date.ParseExact(y.dEmi, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture).CompareTo(Date.ParseExact(x.dEmi, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture))
                     End If
             End Select
 
@@ -1042,12 +1044,12 @@ Public Class frm_NFe_Consulta_Documentos_Destinados
         ''' </summary>
         Private Sub Calcula_Totais()
             Try
-                VL_TOTAL_GERAL = CStr(CDbl(VL_TOTAL_GERAL) + CDbl(vNF))
+                VL_TOTAL_GERAL = CStr(CDbl(VL_TOTAL_GERAL) + Val(vNF))
                 Select Case tpNF
                     Case "Entrada"
-                        VL_TOTAL_ENTRADA = CStr(CDbl(VL_TOTAL_ENTRADA) + CDbl(_vNF))
+                        VL_TOTAL_ENTRADA = CStr(CDbl(VL_TOTAL_ENTRADA) + Val(_vNF))
                     Case Else
-                        VL_TOTAL_SAIDA = CStr(CDbl(VL_TOTAL_SAIDA) + CDbl(_vNF))
+                        VL_TOTAL_SAIDA = CStr(CDbl(VL_TOTAL_SAIDA) + Val(_vNF))
                 End Select
             Catch ex As Exception
                 Trata_Erros(ex.Message + vbNewLine & "Natureza do Evento: " + System.Reflection.MethodInfo.GetCurrentMethod().Name, "", Nothing)
