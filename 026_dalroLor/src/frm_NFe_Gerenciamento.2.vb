@@ -84,9 +84,9 @@ Partial Public Class frm_NFe_Gerenciamento
             ' The ticks are saved to TMP_NFE_DISTRIBUICAO before this reload.
             Carrega_Grid(True)
 
-            If dgv_Pesquisa.RowCount <= 0 Then Exit Sub
+            If dgv_Pesquisa.RowCount <= 0 Then Call Procedures.Loading_Fim(False) : Exit Sub
 
-            If MsgBox("Confirma operação?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + vbDefaultButton2, My.Application.Info.Title) = vbNo Then Exit Sub
+            If MsgBox("Confirma operação?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + vbDefaultButton2, My.Application.Info.Title) = vbNo Then Call Procedures.Loading_Fim(False) : Exit Sub
 
 
             ' X_DANFE_PAI_RET of the current branch decides whether GerarXmlPdf also produces the
@@ -162,7 +162,7 @@ Partial Public Class frm_NFe_Gerenciamento
 
                     ' Same "{code} - {name}" pattern as the customer folder built in
                     ' SalvarArquivos, e.g. "25 - Name".
-                    nomePastaCliente = $"{item} - {registros.First().Nome}"
+                    nomePastaCliente = $"{item} - {If(registros.Any(), registros.First().Nome, "")}"
 
                     frm_Principal.st_Status.Text = $"Aguarde... Enviando para {clienteIdEmail}."
                     Application.DoEvents()
@@ -298,8 +298,8 @@ Partial Public Class frm_NFe_Gerenciamento
 
             Next
 
-            ' The deletes run only if every copy succeeded; an exception skips them, the files
-            ' stay, and the next row copies them into its own customer folder.
+            ' The deletes run here when every copy succeeded; on an exception the Catch clears
+            ' the working folders instead, so the next row starts with empty working folders.
             Dim itensArquivosDistribuicaoXml As String() =
                 Directory.GetFiles(diretorioArquivoNfeDistribuicao, "*")
 
@@ -324,7 +324,21 @@ Partial Public Class frm_NFe_Gerenciamento
             ' row.
             Call Procedures.Trata_Erros(ex.Message + vbCrLf + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
 
+            Call LimparArquivosTrabalho()
+
         End Try
+
+    End Sub
+
+    Private Sub LimparArquivosTrabalho()
+
+        For Each item In Directory.GetFiles(Path.Combine(My.Application.Info.DirectoryPath, "NFe\Distribuicao"), "*")
+            Call File.Delete(item)
+        Next
+
+        For Each item In Directory.GetFiles(Path.Combine(My.Application.Info.DirectoryPath, "Arquivos"), "*")
+            Call File.Delete(item)
+        Next
 
     End Sub
 
