@@ -54,10 +54,12 @@ Partial Public Class frm_NFe_Gerenciamento
                               "CD_EMPRESA = " & Codigo_Empresa
 
                     Call Procedures.Abrir_RecordSet(Reflection.MethodInfo.GetCurrentMethod().Name, MyBase.Name, 0, Rst_Pesquisa, Str_SQL)
+                    Try
 
                     Str_SQL = String.Empty
 
                     If .RecordCount = 0 Then
+                        lbl_Filial.Text = ""
                         Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Filial, "Nenhuma Filial com este Código", ErrorIconAlignment.MiddleLeft)
                         ' Cancelling keeps focus in the box until a valid code or non-numeric text
                         ' is entered.
@@ -69,7 +71,9 @@ Partial Public Class frm_NFe_Gerenciamento
                         Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Filial, "", ErrorIconAlignment.MiddleLeft)
                     End If
 
+                    Finally
                     .Close()
+                    End Try
                     Rst_Pesquisa = Nothing
                 End With
             Else
@@ -162,6 +166,7 @@ Partial Public Class frm_NFe_Gerenciamento
                               "WHERE CD_ENTIDADE = " + txt_Entidade.Text
 
                     Call Procedures.Abrir_RecordSet(Reflection.MethodInfo.GetCurrentMethod().Name, MyBase.Name, 0, Rst_Pesquisa, Str_SQL)
+                    Try
 
                     Str_SQL = String.Empty
 
@@ -174,7 +179,9 @@ Partial Public Class frm_NFe_Gerenciamento
                         Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Entidade, "", ErrorIconAlignment.MiddleLeft)
                     End If
 
+                    Finally
                     .Close()
+                    End Try
                     Rst_Pesquisa = Nothing
 
                 End With
@@ -371,6 +378,7 @@ Partial Public Class frm_NFe_Gerenciamento
                 ' NFe\Distribuicao folder under the application directory.
                 txt_Diretorio.Text = My.Application.Info.DirectoryPath + "\NFe\Distribuicao"
             End If
+            fd.Dispose()
 
         Catch ex As Exception
 
@@ -433,6 +441,7 @@ Partial Public Class frm_NFe_Gerenciamento
                                     Get_Filtro_Entidade_Filial(Me)
 
                     Call Abrir_RecordSet(Reflection.MethodInfo.GetCurrentMethod().Name, MyBase.Name, 0, Rst_Pesquisa, Str_SQL)
+                    Try
 
                     Str_SQL = String.Empty
 
@@ -445,7 +454,9 @@ Partial Public Class frm_NFe_Gerenciamento
                         Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Transportador, "", ErrorIconAlignment.MiddleLeft)
                     End If
 
+                    Finally
                     .Close()
+                    End Try
                     Rst_Pesquisa = Nothing
 
                 End With
