@@ -72,6 +72,7 @@ Partial Public Class frm_NotaFiscal_Entrada
 
             Cmd_Delete = ""
 
+            Try
             With Tabela
                 .ActiveConnection = CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -163,6 +164,9 @@ Partial Public Class frm_NotaFiscal_Entrada
                     MsgBox("Foi Gerando um Lançamento de Adiantamento em Transferência entre Contas Correntes," & vbNewLine & "referente a Nota Fiscal de Devolução Atual.!" & vbNewLine & "Código Transferência: " & .Fields("CD_TRANSFERENCIA").Value, MsgBoxStyle.Information, My.Application.Info.Title)
                 End If
             End With
+            Finally
+                If Tabela.State = 1 Then Tabela.Close()
+            End Try
 
         Catch ex As Exception
             'Erro
@@ -229,7 +233,7 @@ Partial Public Class frm_NotaFiscal_Entrada
 
                     ' Only the first row is taken, and the query sets no order, so with several
                     ' matches the chosen account is not fixed.
-                    If .RecordCount > 0 Then
+                    If .RecordCount > 0 AndAlso Trim(X_CNPJ) <> "" Then
                         Codigo_Conta_Contabil = .Fields("CD_CONTA").Value
                     End If
 
