@@ -4,10 +4,11 @@ Partial Public Class frm_NotaFiscal_Entrada
     ''' <summary>
     ''' Uses the supplier's open advance balance to settle the payable instalments of the invoice in
     ''' lbl_Cod, writing for each instalment a payment row, a matching advance-use row and the
-    ''' accounting entries. Each Execute commits on its own, so if one fails, the rows already
-    ''' written stay and the Catch only reports the message.
+    ''' accounting entries. The instalment writes run in one transaction, so if one fails, the
+    ''' Catch rolls back the rows already written and reports the message.
     ''' </summary>
     Private Sub Documento_Baixa_Adiantamento()
+        Dim Em_Transacao As Boolean = False
         Try
             '###################################################################################################
             '(ROTINA PROVISÓRIA ATÉ DEIXAR O MODELO DE DADOS DO ENTRADAS => TITULOS APAGAR
@@ -40,23 +41,26 @@ Partial Public Class frm_NotaFiscal_Entrada
                              "FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS " & _
                              "WHERE (CD_EMPRESA = " & Variaveis.Codigo_Empresa & ") AND (CD_FILIAL = " & Variaveis.Codigo_Filial & ") " & _
                              "GROUP BY CD_CONTA_CORRENTE_ENTRADA, CD_ENTIDADE, X_ADTO_FORNECEDOR " & _
-                             "HAVING CD_ENTIDADE = " & Val(txt_Fornecedor.Text) & " AND X_ADTO_FORNECEDOR = 1 "
+                             "HAVING CD_ENTIDADE = " & Val(txt_Fornecedor.Text) & " AND X_ADTO_FORNECEDOR = 1 " & _
+                             "ORDER BY ISNULL(SUM(VL_SAIDA),0) - ISNULL(SUM(VL_ENTRADA),0) DESC"
                 Else
                     Filtro = "SELECT ISNULL(SUM(VL_SAIDA),0) AS VL_SAIDA, CD_CONTA_CORRENTE_ENTRADA " & _
                              "FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS " & _
                              "WHERE (CD_EMPRESA = " & Variaveis.Codigo_Empresa & ") " & _
                              "GROUP BY CD_CONTA_CORRENTE_ENTRADA, CD_ENTIDADE, X_ADTO_FORNECEDOR " & _
-                             "HAVING CD_ENTIDADE = " & Val(txt_Fornecedor.Text) & " AND X_ADTO_FORNECEDOR = 1 "
+                             "HAVING CD_ENTIDADE = " & Val(txt_Fornecedor.Text) & " AND X_ADTO_FORNECEDOR = 1 " & _
+                             "ORDER BY ISNULL(SUM(VL_SAIDA),0) - ISNULL(SUM(VL_ENTRADA),0) DESC"
                 End If
 
                 Call Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst_Adto, Filtro)
                 Filtro = String.Empty
 
                 ' Only the first group's sum is read. The query groups by
-                ' CD_CONTA_CORRENTE_ENTRADA, so a supplier with advances in more than one account
-                ' returns one row per account.
+                ' CD_CONTA_CORRENTE_ENTRADA and orders the accounts by open balance, so the
+                ' account with the largest balance comes first and the second sum uses it too.
                 If .RecordCount > 0 Then
                     Vl_Adto_Saida = .Fields("VL_SAIDA").Value
+                    Cd_Conta_Corrente_STR = .Fields("CD_CONTA_CORRENTE_ENTRADA").Value.ToString()
                 End If
 
                 ' The same recordset is reused for the second sum, so it must be closed before
@@ -74,13 +78,15 @@ Partial Public Class frm_NotaFiscal_Entrada
                              "FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS " & _
                              "WHERE (CD_EMPRESA = " & Variaveis.Codigo_Empresa & ") AND (CD_FILIAL = " & Variaveis.Codigo_Filial & ") " & _
                              "GROUP BY CD_CONTA_CORRENTE_ENTRADA, CD_ENTIDADE, X_ADTO_FORNECEDOR " & _
-                             "HAVING CD_ENTIDADE = " & Val(txt_Fornecedor.Text) & " AND X_ADTO_FORNECEDOR = 1"
+                             "HAVING CD_ENTIDADE = " & Val(txt_Fornecedor.Text) & " AND X_ADTO_FORNECEDOR = 1" & _
+                             " AND CD_CONTA_CORRENTE_ENTRADA = " & Val(Cd_Conta_Corrente_STR)
                 Else
                     Filtro = "SELECT ISNULL(SUM(VL_ENTRADA),0) AS VL_ENTRADA, CD_CONTA_CORRENTE_ENTRADA " & _
                              "FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS " & _
                              "WHERE (CD_EMPRESA = " & Variaveis.Codigo_Empresa & ") " & _
                              "GROUP BY CD_CONTA_CORRENTE_ENTRADA, CD_ENTIDADE, X_ADTO_FORNECEDOR " & _
-                             "HAVING CD_ENTIDADE = " & Val(txt_Fornecedor.Text) & " AND X_ADTO_FORNECEDOR = 1"
+                             "HAVING CD_ENTIDADE = " & Val(txt_Fornecedor.Text) & " AND X_ADTO_FORNECEDOR = 1" & _
+                             " AND CD_CONTA_CORRENTE_ENTRADA = " & Val(Cd_Conta_Corrente_STR)
                 End If
 
                 Call Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst_Adto, Filtro)
@@ -184,6 +190,8 @@ Partial Public Class frm_NotaFiscal_Entrada
                                     ' instalment stays open on the advance. The query has no ORDER
                                     ' BY, so instalments are taken in the order the server returns
                                     ' them.
+                                    ConexaoBd.CnBanco.BeginTrans()
+                                    Em_Transacao = True
                                     While Not Rst_Parcelas.EOF AndAlso Vl_Pagamento_Atual > 0
 
                                         My.Forms.frm_Principal.st_Status.Text = "Aguarde ... Gerando Baixa Título/Adiantamento."
@@ -354,6 +362,8 @@ Partial Public Class frm_NotaFiscal_Entrada
 
                                         Rst_Parcelas.MoveNext()
                                     End While
+                                    ConexaoBd.CnBanco.CommitTrans()
+                                    Em_Transacao = False
                                 Else
                                     MsgBox("Saldo de Adiantamento não pode ser Utilizado!" & _
                                            vbNewLine & "Entidade não Possui Nenhuma Conta Contábil Vinculada.", _
@@ -381,6 +391,9 @@ Partial Public Class frm_NotaFiscal_Entrada
             '###################################################################################################
 
         Catch ex As Exception
+            If Em_Transacao Then
+                ConexaoBd.CnBanco.RollbackTrans()
+            End If
             Call Trata_Erros(ex.Message & vbNewLine & _
                                 "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, _
                                 Me.Name, Nothing)
