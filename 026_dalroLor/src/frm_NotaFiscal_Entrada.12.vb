@@ -9,7 +9,7 @@ Partial Public Class frm_NotaFiscal_Entrada
 
     '21/06/2022 - Chamado 14030
     Private Sub Atualiza_Valor_Reposicao()
-        Dim rst As Recordset
+        Dim rst As Recordset = Nothing
 
         Try
             frm_Principal.st_Status.Text = "Aguarde... Verificando se Atualiza Valor de Reposição."
@@ -53,6 +53,8 @@ Partial Public Class frm_NotaFiscal_Entrada
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name,
                              Me.Name, Nothing)
+        Finally
+            If rst IsNot Nothing AndAlso rst.State = ObjectStateEnum.adStateOpen Then rst.Close()
         End Try
     End Sub
 
