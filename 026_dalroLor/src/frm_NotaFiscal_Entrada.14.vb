@@ -189,13 +189,17 @@ Partial Public Class frm_NotaFiscal_Entrada
 
                             If .Fields("X_CONTROLE_ESTOQUE_LOTE").Value = True And X_CD_Lote = "" Then
                                 MessageBox.Show("O item " & .Fields("CD_MATERIAL").Value & " - '" & .Fields("DS_MATERIAL").Value & "'" & vbNewLine & "está configurado para controle de lote, porém está sem Lote informado.", "Atenção", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                                .Close()
+                                X_RecordSet1.Close()
                                 Exit Sub
                             End If
+                            .Close()
                         End With
 
                         X_RecordSet1.MoveNext()
                     Loop
                 End If
+                .Close()
             End With
 
             If MsgBox("Confirma Finalizar Lançamento?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = vbNo Then Exit Sub
