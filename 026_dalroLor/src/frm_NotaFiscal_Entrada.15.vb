@@ -133,8 +133,8 @@ Partial Public Class frm_NotaFiscal_Entrada
                         Do Until rs_.EOF
                             ' Items without a guide value get the difference between grade ST and
                             ' invoice ST, while items with a guide value keep it. dVlResto ends
-                            ' with the value from the last row read, and that is the amount later
-                            ' split into installments.
+                            ' with the value from the last row read; when guide values are summed
+                            ' below, that total replaces it as the amount split into installments.
                             If CDbl(rs_.Fields("VL_ST_GUIA").Value) <= 0 Then
                                 strDiferencia = CDbl(rs_.Fields("VL_ICMS_SUBST_GRADE").Value) - CDbl(rs_.Fields("VL_ICMS_SUBST").Value)
                                 dVlResto = CDbl(ed_VlICMSST_GRADE.Text) - CDbl(ed_VlICMS_Subst.Text)
@@ -166,6 +166,9 @@ Partial Public Class frm_NotaFiscal_Entrada
                                 MsgBoxStyle.Critical,
                                 My.Application.Info.Title)
                         Call Procedures.Transacao_Cancelar(Me)
+                        If rs_.State = 1 Then
+                            Call rs_.Close()
+                        End If
                         Exit Sub
                     End If
 
@@ -189,6 +192,9 @@ Partial Public Class frm_NotaFiscal_Entrada
                         strVlGNRE = CStr(CDbl(rs_.Fields("VL_ICMS_ST_GNRE").Value))
                         strValorTotalST = CStr(CDbl(rs_.Fields("VL_ST_GUIA").Value))
                         strBaseGNRE = CStr(CDbl(rs_.Fields("VL_BASE_ICMS_ST_GNRE").Value))
+                        If CDbl(strValorTotalST) > 0 Then
+                            dVlResto = CDbl(strValorTotalST)
+                        End If
                     End If
 
                     If rs_.State = 1 Then
@@ -293,8 +299,8 @@ Partial Public Class frm_NotaFiscal_Entrada
 
                     If rs_FrPagto.RecordCount > 0 Then
 
-                        ' With a negative dVlResto, dVlParcela stays 0 and no installments are
-                        ' written, yet the title and GNRE are still committed below.
+                        ' With a negative dVlResto, dVlParcela stays 0, no installments are
+                        ' written, and the transaction is rolled back below.
                         If dVlResto > 0 Then
                             dVlParcela = Format((dVlResto / rs_Rateio.RecordCount), "0.00")
                             dVlParcela = Strings.Left(dVlParcela, InStr(1, Format(dVlParcela, "Standard"), ",") + 2)
@@ -332,6 +338,13 @@ Partial Public Class frm_NotaFiscal_Entrada
                                                         Replace(CDbl(dVlParcela + dVlAcertoParcela), ",", ".") & ")")
                                 rs_FrPagto.MoveNext()
                             Loop
+                        Else
+                            Call Procedures.Transacao_Cancelar(Me)
+                            Call rs_FrPagto.Close()
+                            MsgBox("GNRE não Pode ser Gerada!" & vbCrLf & "Valor Total Menor ou Igual a Zero.",
+                                   MsgBoxStyle.Critical,
+                                   My.Application.Info.Title)
+                            Exit Sub
                         End If
 
                         dVlParcela = 0
@@ -339,6 +352,7 @@ Partial Public Class frm_NotaFiscal_Entrada
                         dVlAcertoParcela = 0
 
                         If Procedures.Transacao_Finalizar(Me) = False Then
+                            Call rs_FrPagto.Close()
                             Exit Sub
                         End If
 
@@ -373,6 +387,11 @@ Partial Public Class frm_NotaFiscal_Entrada
             ' from being reported.
             Try
                 Call Procedures.Transacao_Cancelar(Me)
+            Catch
+            End Try
+            Try
+                If rs_ IsNot Nothing AndAlso rs_.State = 1 Then rs_.Close()
+                If rs_Rateio IsNot Nothing AndAlso rs_Rateio.State = 1 Then rs_Rateio.Close()
             Catch
             End Try
             Call Procedures.Trata_Erros(e.Message & vbCrLf & "Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
