@@ -12,6 +12,9 @@ Partial Public Class frm_NotaFiscal_Entrada
 
         Dim StrMsg As String = ""
 
+        Dim _Rst As ADODB.Recordset = Nothing
+        Dim _Rst_Nf As ADODB.Recordset = Nothing
+
         Try
 
             If X_Verificar_Qtde_OC Then
@@ -19,7 +22,7 @@ Partial Public Class frm_NotaFiscal_Entrada
                 frm_Principal.st_Status.Text = "Aguarde... Verificando Quantidade Ordem de Compra."
                 Application.DoEvents()
 
-                Dim _Rst As New ADODB.Recordset
+                _Rst = New ADODB.Recordset
                 Dim sSql As String = ""
 
                 _Rst.ActiveConnection = ConexaoBd.CnBanco
@@ -33,7 +36,7 @@ Partial Public Class frm_NotaFiscal_Entrada
 
                 If _Rst.RecordCount > 0 Then
 
-                    Dim _Rst_Nf As New ADODB.Recordset
+                    _Rst_Nf = New ADODB.Recordset
 
                     _Rst_Nf.ActiveConnection = ConexaoBd.CnBanco
                     _Rst_Nf.CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -63,24 +66,27 @@ Partial Public Class frm_NotaFiscal_Entrada
 
                             If .RecordCount > 0 Then
 
+                                Dim _Qtde_Nf As Decimal = 0
+
                                 While Not .EOF
 
                                     frm_Principal.st_Status.Text = "Aguarde... Validando Quantidade OC/Item NF."
                                     Application.DoEvents()
 
-                                    ' Each invoice row for the material is compared on its own
-                                    ' against the whole order quantity, with no summing. An order
-                                    ' of 10 received as two rows of 5 reports both rows.
-                                    If CDbl(_Rst_Nf("NR_QUANTIDADE").Value) <> CDbl(_Rst("NR_QUANTIDADE").Value) Then
-                                        StrMsg = StrMsg & "Produto: " & _Rst_Nf("CD_MATERIAL").Value & " - " & _Rst_Nf("DS_MATERIAL").Value &
-                                                          vbNewLine &
-                                                          "Qtde NF: " & Format(CDbl(_Rst_Nf("NR_QUANTIDADE").Value), "Standard") & "   Qtde OC: " & Format(CDbl(_Rst("NR_QUANTIDADE").Value), "Standard") & vbNewLine
-                                        _Result = False
-                                    End If
+                                    ' The invoice rows for the material are summed, and the total
+                                    ' is compared against the whole order quantity below.
+                                    _Qtde_Nf = _Qtde_Nf + CDec(_Rst_Nf("NR_QUANTIDADE").Value)
 
                                     .MoveNext()
 
                                 End While
+
+                                If _Qtde_Nf <> CDec(_Rst("NR_QUANTIDADE").Value) Then
+                                    StrMsg = StrMsg & "Produto: " & _Rst("CD_MATERIAL").Value & " - " & _Rst("DS_MATERIAL").Value &
+                                                      vbNewLine &
+                                                      "Qtde NF: " & Format(_Qtde_Nf, "Standard") & "   Qtde OC: " & Format(CDbl(_Rst("NR_QUANTIDADE").Value), "Standard") & vbNewLine
+                                    _Result = False
+                                End If
 
                             Else
 
@@ -113,8 +119,18 @@ Partial Public Class frm_NotaFiscal_Entrada
 
         Catch ex As Exception
 
-            ' After an error, the result stays True unless mismatches were already collected.
+            ' After an error, the entry is treated as not matching the order.
+            _Result = False
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
+
+        Finally
+
+            If _Rst_Nf IsNot Nothing AndAlso _Rst_Nf.State = 1 Then
+                _Rst_Nf.Close()
+            End If
+            If _Rst IsNot Nothing AndAlso _Rst.State = 1 Then
+                _Rst.Close()
+            End If
 
         End Try
 
