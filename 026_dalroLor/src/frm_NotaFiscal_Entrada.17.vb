@@ -11,6 +11,9 @@ Partial Public Class frm_NotaFiscal_Entrada
 
         ' -- Grava Logs Materiais
         Dim X_Str_Log As New StringBuilder
+        Dim Tb1 As ADODB.Recordset = Nothing
+        Dim Tb2 As ADODB.Recordset = Nothing
+        Dim TbComposicao As ADODB.Recordset = Nothing
 
         ' Cancels the loaded purchase entry after the period, status, permission, serial-number
         ' and payables checks. X_Str_Log collects a marker for each step passed, and the Finally
@@ -79,7 +82,7 @@ Partial Public Class frm_NotaFiscal_Entrada
                 Exit Sub
             End If
 
-            Dim Tb1 = New ADODB.Recordset
+            Tb1 = New ADODB.Recordset
             Dim X_SQL As String = ""
 
             '-- verifica se existe Titulo gerado baixado
@@ -100,6 +103,23 @@ Partial Public Class frm_NotaFiscal_Entrada
             Call Procedures.Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Tb1, X_SQL)
             X_SQL = String.Empty
 
+            ' Every payable of the entry is checked for settlements before any of them is deleted.
+            Dim CmdBaixas As New ADODB.Command
+            With CmdBaixas
+                .ActiveConnection = ConexaoBd.CnBanco
+                .CommandType = ADODB.CommandTypeEnum.adCmdText
+                .CommandText = "SELECT B.CD_LANCAMENTO FROM DBO.TBL_FINANCEIRO_TITULOS_APAGAR_BAIXAS B INNER JOIN DBO.TBL_FINANCEIRO_TITULOS_APAGAR T ON B.CD_LANCAMENTO = T.CD_LANCAMENTO WHERE T.CD_ENTRADA_COMPRA = ?"
+                .Parameters.Append(.CreateParameter("", ADODB.DataTypeEnum.adBigInt, ADODB.ParameterDirectionEnum.adParamInput, 0, CLng(lbl_Cod.Text)))
+            End With
+            Tb2 = CmdBaixas.Execute()
+            If Not Tb2.EOF Then
+                MsgBox("Atenção! Titulo já baixado pelo Financeiro Contas a Pagar! Para Cancelar Cancele a Baixa do Titulo.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                frm_Principal.st_Status.Text = "Titulo Já Baixado pelo Financeiro."
+                Application.DoEvents()
+                Exit Sub
+            End If
+            Tb2.Close()
+
             ' For each payable of this entry with no settlement rows, the receipts, installments
             ' and agenda items keyed by its CD_LANCAMENTO are removed before the title row. Any
             ' settlement stops the cancellation before the status change at 178.
@@ -107,7 +127,7 @@ Partial Public Class frm_NotaFiscal_Entrada
 
                 While Tb1.EOF = False
 
-                    Dim Tb2 As New ADODB.Recordset
+                    Tb2 = New ADODB.Recordset
                     With Tb2
                         .ActiveConnection = ConexaoBd.CnBanco
                         .CursorLocation = 3
@@ -189,7 +209,7 @@ Partial Public Class frm_NotaFiscal_Entrada
             Application.DoEvents()
 
             ' -- Material Produzido
-            Dim TbComposicao As New ADODB.Recordset
+            TbComposicao = New ADODB.Recordset
 
             With TbComposicao
                 .ActiveConnection = ConexaoBd.CnBanco
@@ -369,6 +389,10 @@ Partial Public Class frm_NotaFiscal_Entrada
             X_Str_Log.Append($"Exception:{ex.ToString()}")
             Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         Finally
+
+            If Tb1 IsNot Nothing AndAlso Tb1.State = ADODB.ObjectStateEnum.adStateOpen Then Tb1.Close()
+            If Tb2 IsNot Nothing AndAlso Tb2.State = ADODB.ObjectStateEnum.adStateOpen Then Tb2.Close()
+            If TbComposicao IsNot Nothing AndAlso TbComposicao.State = ADODB.ObjectStateEnum.adStateOpen Then TbComposicao.Close()
 
             Try
                 ' ----------------------------------
