@@ -65,22 +65,25 @@ Partial Public Class frm_NotaFiscal_Entrada
             sSql_Itens = String.Empty
             '<--------------------------------------->
 
-            If TbItens.RecordCount > 0 Then
+            Try
+                If TbItens.RecordCount > 0 Then
 
-                frm_Principal.st_Status.Text = "Aguarde... Calculando Impostos."
-                System.Windows.Forms.Application.DoEvents()
+                    frm_Principal.st_Status.Text = "Aguarde... Calculando Impostos."
+                    System.Windows.Forms.Application.DoEvents()
 
-                While Not TbItens.EOF
-                    ' Taxes are recalculated per copied item, keyed by the new entry, item, CME
-                    ' and material. This must finish before SP_TOTAL_COMPRAS_NOTAFISCAL_ENTRADA
-                    ' runs, so the header totals sum the recalculated item values.
-                    ConexaoBd.CnBanco.Execute("SP_CALCULA_IMPOSTOS_COMPRAS_NOTA_ENTRADA " & Codigo_Pesquisado & "," & TbItens.Fields("CD_ITEM").Value & "," & TbItens.Fields("CD_CME").Value & "," & TbItens.Fields("CD_MATERIAL").Value,
-                                                  System.Reflection.Missing.Value)
-                    TbItens.MoveNext()
-                End While
-            End If
-            TbItens.Close()
-            TbItens = Nothing
+                    While Not TbItens.EOF
+                        ' Taxes are recalculated per copied item, keyed by the new entry, item, CME
+                        ' and material. This must finish before SP_TOTAL_COMPRAS_NOTAFISCAL_ENTRADA
+                        ' runs, so the header totals sum the recalculated item values.
+                        ConexaoBd.CnBanco.Execute("SP_CALCULA_IMPOSTOS_COMPRAS_NOTA_ENTRADA " & Codigo_Pesquisado & "," & TbItens.Fields("CD_ITEM").Value & "," & TbItens.Fields("CD_CME").Value & "," & TbItens.Fields("CD_MATERIAL").Value,
+                                                      System.Reflection.Missing.Value)
+                        TbItens.MoveNext()
+                    End While
+                End If
+            Finally
+                If TbItens.State = 1 Then TbItens.Close()
+                TbItens = Nothing
+            End Try
             'Ajusta Valores Cabeçalho
             frm_Principal.st_Status.Text = "Aguarde... Calculando Totais."
             System.Windows.Forms.Application.DoEvents()
@@ -221,10 +224,10 @@ Partial Public Class frm_NotaFiscal_Entrada
             frm_Principal.st_Status.Text = "Aguarde... Buscando Cotação da Moeda."
             System.Windows.Forms.Application.DoEvents()
 
-            ' The count covers every rate of the currency, but the lookup takes only rates above
-            ' zero, newest DT_COTACAO first. For example, 5.10 on one day and 5.25 on a later day
+            ' The count and the lookup cover only rates above zero; the lookup takes the newest
+            ' DT_COTACAO first. For example, 5.10 on one day and 5.25 on a later day
             ' gives 5.25. The emission date only gates this lookup; the rate is not chosen by it.
-            If Busca_Count("TBL_FINANCEIRO_MOEDAS_COTACAO", "CD_MOEDA = " & txt_Moeda.Text & " ") > 0 Then
+            If Busca_Count("TBL_FINANCEIRO_MOEDAS_COTACAO", "VL_COTACAO > 0 AND CD_MOEDA = " & txt_Moeda.Text & " ") > 0 Then
                 txt_VlCotacao.Text = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "VL_COTACAO", "TBL_FINANCEIRO_MOEDAS_COTACAO", "VL_COTACAO > 0 AND CD_MOEDA = " & txt_Moeda.Text & "", "TOP 1 VL_COTACAO", " ORDER BY DT_COTACAO DESC ")
             Else
                 ' With no rate on file, the value falls back to 1.
