@@ -108,6 +108,7 @@ Partial Public Class frm_NotaFiscal_Entrada
                 Case "CHAMOU_CADASTRO"
                     If Codigo_Pesquisado > 0 Then
                         Localizar()
+                        AdequarTelaConformeRamoAtividade(Codigo_Empresa)
                         Exit Sub
                     End If
                 Case "frm_NFe_Consulta_Documentos_Destinados"
