@@ -48,6 +48,7 @@ Partial Public Class frm_NotaFiscal_Entrada
                                       ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
                         txt_Transportador.Focus()
+                        .Close()
                         Exit Sub
                     End If
 
@@ -58,6 +59,7 @@ Partial Public Class frm_NotaFiscal_Entrada
                                       ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
                         txt_Transportador.Focus()
+                        .Close()
                         Exit Sub
 
                     End If
