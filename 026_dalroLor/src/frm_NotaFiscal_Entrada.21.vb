@@ -349,8 +349,9 @@ Partial Public Class frm_NotaFiscal_Entrada
     End Sub
 
     Private Sub txt_VlSeguro_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_VlSeguro.KeyPress
-        ' Unlike the other value fields, keystrokes here are never blocked by Verifica_Itens. It
-        ' runs on validation instead, and its result is not used.
+        ' As in the other value fields, Verifica_Itens decides whether the keystroke is discarded.
+        ' It also runs on validation here, where its result is not used.
+        e.Handled = Verifica_Itens()
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
 
