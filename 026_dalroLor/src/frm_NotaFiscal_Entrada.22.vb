@@ -149,6 +149,7 @@ Partial Public Class frm_NotaFiscal_Entrada
                     dsMater_PI = Rst.Fields("DS_CME").Value
                 Else
                     MsgBox("Atenção! Cme Padrão de Importação, não Informado no Cadastro da Filial. Operação Cancelada.", vbOKOnly + vbExclamation, My.Application.Info.Title)
+                    If Rst.State = 1 Then Rst.Close()
                     Exit Sub
                 End If
 
@@ -200,6 +201,12 @@ Partial Public Class frm_NotaFiscal_Entrada
 
                     'Salva cabecalho
                     Gravar(0)
+
+                    If Not IsNumeric(lbl_Cod.Text) Then
+                        If Rst.State = 1 Then Rst.Close()
+                        frm_Principal.st_Status.Text = "Pronto."
+                        Exit Sub
+                    End If
 
                     frm_Principal.st_Status.Text = "Aguarde... Importando Produtos."
 
