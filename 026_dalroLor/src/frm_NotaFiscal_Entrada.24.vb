@@ -47,7 +47,7 @@ Partial Public Class frm_NotaFiscal_Entrada
 
                 'Se Material estiver marcado Não Calcula Markup, não Recalcula
                 If _contextoIoc.BuscarTodosRegistros(Of NaturezaMaterial)(Function(x) x.Codigo = parInternoCodigoCme).FirstOrDefault().CalcularPrecoVendaMarkup = False Then
-                    Exit Sub
+                    Continue For
                 End If
 
                 If ConfiguracoesMarkup Is Nothing Then
@@ -75,7 +75,7 @@ Partial Public Class frm_NotaFiscal_Entrada
                     Case Mivorio.Empresarial.Entities.Empresa.Enum.FormaCalculoMarkup.Base_Operacao_Item
                         VL_CUSTO_FINAL_MEDIO = ItemNota.ValorCustoOperacao
                     Case Mivorio.Empresarial.Entities.Empresa.Enum.FormaCalculoMarkup.Custo_Medio_Atual_Entrada
-                        VL_CUSTO_FINAL_MEDIO = Valor_Custo_Medio.ValorCustoMedio
+                        VL_CUSTO_FINAL_MEDIO = If(Valor_Custo_Medio?.ValorCustoMedio, 0)
 
                         If VL_CUSTO_FINAL_MEDIO <= 0 Then
                             Dim msgAviso As String = $"ATENÇÃO!!!{vbCrLf}{vbCrLf}Valor do Custo para Cálculo do Markup Igual a 0 [Zero]!"
@@ -219,6 +219,9 @@ Partial Public Class frm_NotaFiscal_Entrada
 
                 Loading_Fim(False)
             Next
+
+            ' With every item skipped there is nothing to show or reprocess.
+            If listaEntradaCalculoMarkup.Count = 0 Then Exit Sub
 
             Variaveis.frm_Nome = Me.Name
 
