@@ -328,7 +328,7 @@ Partial Public Class frm_NotaFiscal_Entrada
                                     VL_CUSTO_CALCULO = itemTabelaPrecos.VL_UNITARIO
                                 End If
 
-                                VL_VENDA_MATERIAL_SISTEMA = (CDbl(VL_CUSTO_CALCULO) / ((100 - (CDbl(NR_PR_OUTRAS_ATUAL + NR_PR_ICMS_ATUAL + NR_PR_DESPESA_FIXAS_ATUAL + NR_PR_LUCRO_ATUAL))) / 100))
+                                VL_VENDA_MATERIAL_SISTEMA = (CDbl(VL_CUSTO_CALCULO) / ((100 - (Val(NR_PR_OUTRAS_ATUAL) + Val(NR_PR_ICMS_ATUAL) + Val(NR_PR_DESPESA_FIXAS_ATUAL) + Val(NR_PR_LUCRO_ATUAL))) / 100))
 
                                 _contextoIoc.ExecutarComando("UPDATE DBO.TBL_TABELA_PRECOS_ITENS SET VL_UNITARIO = " & Replace(VL_VENDA_MATERIAL_SISTEMA, ",", ".") & " WHERE CD_ID = " & itemTabelaPrecos.CD_ID)
                             Else
@@ -340,6 +340,7 @@ Partial Public Class frm_NotaFiscal_Entrada
 
                             If CDbl(itemTabelaPrecos.PR_TABELA_PRECO_MARKUP) > 0 Then
                                 VL_VENDA_MATERIAL_SISTEMA = CDbl(VL_VENDA_MATERIAL_SISTEMA) + CDbl(VL_VENDA_MATERIAL_SISTEMA) * CDbl(itemTabelaPrecos.PR_TABELA_PRECO_MARKUP) / 100
+                                _contextoIoc.ExecutarComando("UPDATE DBO.TBL_TABELA_PRECOS_ITENS SET VL_UNITARIO = " & Replace(VL_VENDA_MATERIAL_SISTEMA, ",", ".") & " WHERE CD_ID = " & itemTabelaPrecos.CD_ID)
                             End If
 
                             Dim mascaraVLs As String = $"#,{New String("#"c, Numero_Casas_Decimais_Vl_Unitario)}0.{New String("0"c, Numero_Casas_Decimais_Vl_Unitario)}"
@@ -348,7 +349,7 @@ Partial Public Class frm_NotaFiscal_Entrada
                             VL_VENDA_MATERIAL_SISTEMA = Format(CDbl(VL_VENDA_MATERIAL_SISTEMA), mascaraVLs)
 
                             If configuracoesMarkup.AtualizaCustoParaCustoOperacao AndAlso CDbl(VL_CUSTO_OPERACAO) > 0 Then
-                                _contextoIoc.ExecutarComando("UPDATE DBO.TBL_TABELA_PRECOS_ITENS SET VL_CUSTO = " & Replace(VL_CUSTO_OPERACAO, ",", ".") & " WHERE CD_ID = " & itemTabelaPrecos.CD_ID)
+                                _contextoIoc.ExecutarComando("UPDATE DBO.TBL_TABELA_PRECOS_ITENS SET VL_CUSTO = " & CDbl(VL_CUSTO_OPERACAO).ToString(System.Globalization.CultureInfo.InvariantCulture) & " WHERE CD_ID = " & itemTabelaPrecos.CD_ID)
                             End If
                         Next
                     End If
