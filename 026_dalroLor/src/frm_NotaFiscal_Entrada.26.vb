@@ -34,6 +34,7 @@ Partial Public Class frm_NotaFiscal_Entrada
                 If CDbl(TbGeral.Fields("VL_COTACAO").Value) <= 0 Then
                     MsgBox("Valor da Última Cotação é Menor ou Igual a Zero!" & vbNewLine &
                            "Atualização não pode ser Realizada", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                    TbGeral.Close()
                     Exit Sub
                 End If
                 '....................................................................................................
@@ -42,7 +43,7 @@ Partial Public Class frm_NotaFiscal_Entrada
                 If MsgBox("Confirma Atualizar o Valor da Cotação da Nota Fiscal?" & vbNewLine &
                           "Data Última Cotação: " & Format(CDate(TbGeral.Fields("DT_COTACAO").Value), "dd/MM/yyyy") & vbNewLine &
                           "Valor Última Cotação: " & Format(CDbl(TbGeral.Fields("VL_COTACAO").Value), "#,####0.0000"),
-                          MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.No Then Exit Sub
+                          MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.No Then TbGeral.Close() : Exit Sub
                 '....................................................................................................
                 Dim Valor_Cotacao As String = TbGeral.Fields("VL_COTACAO").Value
                 '....................................................................................................
@@ -242,6 +243,7 @@ Partial Public Class frm_NotaFiscal_Entrada
                         TbGeral.MoveNext()
                     End While
                     MsgBox("Atenção! Ordem de Serviço já Gerada com essa Nota!" & vbNewLine & "Código das Ordens de Serviços: " & vbNewLine & TextoGera, MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                    TbGeral.Close()
                     Exit Sub
                 Else
                     TbGeral.Close()
@@ -305,7 +307,7 @@ Partial Public Class frm_NotaFiscal_Entrada
                                 If .RecordCount > 0 Then
                                     frm_Principal.st_Status.Text = "Aguarde... Atualizando Equipamento da OS."
                                     Application.DoEvents()
-                                    ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_ORDEM_SERVICO SET NR_SERIE = '" & IIf(Not IsDBNull(TbItens.Fields("DS_NR_SERIE").Value), Replace(TbItens.Fields("DS_NR_SERIE").Value & "", "'", "''"), "NULL") & "', DS_EQUIPAMENTO = '" & IIf(Not IsDBNull(TbItens.Fields("DS_MATERIAL").Value), Replace(TbItens.Fields("DS_MATERIAL").Value & "", "'", "''"), "NULL") & "', CD_EQUIPAMENTO = " & IIf(IsNumeric(TbItens.Fields("CD_MATERIAL").Value), TbItens.Fields("CD_MATERIAL").Value, "NULL") & ", CD_MARCA = " & IIf(IsNumeric(TbRef.Fields("CD_MARCA").Value), TbRef.Fields("CD_MARCA").Value, "NULL") & ", CD_MODELO = " & IIf(IsNumeric(TbRef.Fields("CD_MODELO").Value), TbRef.Fields("CD_MODELO").Value, "NULL") & " WHERE CD_ORDEM = " & X_Numero_Ordem)
+                                    ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_ORDEM_SERVICO SET NR_SERIE = " & IIf(Not IsDBNull(TbItens.Fields("DS_NR_SERIE").Value), "'" & Replace(TbItens.Fields("DS_NR_SERIE").Value & "", "'", "''") & "'", "NULL") & ", DS_EQUIPAMENTO = " & IIf(Not IsDBNull(TbItens.Fields("DS_MATERIAL").Value), "'" & Replace(TbItens.Fields("DS_MATERIAL").Value & "", "'", "''") & "'", "NULL") & ", CD_EQUIPAMENTO = " & IIf(IsNumeric(TbItens.Fields("CD_MATERIAL").Value), TbItens.Fields("CD_MATERIAL").Value, "NULL") & ", CD_MARCA = " & IIf(IsNumeric(TbRef.Fields("CD_MARCA").Value), TbRef.Fields("CD_MARCA").Value, "NULL") & ", CD_MODELO = " & IIf(IsNumeric(TbRef.Fields("CD_MODELO").Value), TbRef.Fields("CD_MODELO").Value, "NULL") & " WHERE CD_ORDEM = " & X_Numero_Ordem)
                                     GravarMD5(String.Format("CD_ORDEM = {0}", X_Numero_Ordem), "TBL_ORDEM_SERVICO", "")
                                 End If
                             End With
