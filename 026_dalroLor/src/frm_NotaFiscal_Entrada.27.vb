@@ -36,6 +36,7 @@ Partial Public Class frm_NotaFiscal_Entrada
                     End While
                     MsgBox("Atenção! Ordem de Serviço já Gerada com essa Nota!" & vbCrLf &
                            "Código da Ordem de Serviço: " & txt_OS, MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                    VLRS.Close()
                     Exit Sub
                 End If
                 VLRS.Close()
