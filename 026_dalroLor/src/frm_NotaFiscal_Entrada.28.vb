@@ -43,8 +43,11 @@ Partial Public Class frm_NotaFiscal_Entrada
                         Dim _Recordset As New Recordset
                         Dim _Codigo_Natureza As Long
                         Dim _Descricao_Natureza As String = ""
+                        Dim _Codigo_Natureza_Padrao As Long
+                        Dim _Descricao_Natureza_Padrao As String = ""
                         Dim _SQL As String = ""
 
+                        Try
                         With _Recordset
                             .ActiveConnection = CnBanco
                             .CursorLocation = CursorLocationEnum.adUseClient
@@ -66,6 +69,8 @@ Partial Public Class frm_NotaFiscal_Entrada
                             If IsNumeric(!CD_CME.Value) Then
                                 _Codigo_Natureza = !CD_CME.Value
                                 _Descricao_Natureza = !DS_CME.Value
+                                _Codigo_Natureza_Padrao = _Codigo_Natureza
+                                _Descricao_Natureza_Padrao = _Descricao_Natureza
                             Else
                                 MsgBox("Atenção! Natureza Não Configurada no Cadastro de Tipo de Documento [" & _Codigo_Tipo_Documento & "]. Operação Cancelada.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
 
@@ -122,15 +127,17 @@ Partial Public Class frm_NotaFiscal_Entrada
                             If .RecordCount > 0 Then
                                 Do Until .EOF
                                     ' ISNULL gives 0 when the origin CME has no return CME, which
-                                    ' keeps the current nature.
+                                    ' uses the document type's nature.
                                     Dim _CD_CME_Devolucao As Integer = RepositorioBaseEmpresarial.ObterInstancia.BuscarPorQuery(Of Integer)(String.Format("SELECT ISNULL(CD_CME_DEVOLUCAO, 0) FROM TBL_CME  WHERE CD_CME = {0}", _Recordset!CD_CME.Value))
 
-                                    ' The replaced nature carries over to later items whose CME
-                                    ' has no return CME; they do not go back to the document
+                                    ' Items whose CME has no return CME go back to the document
                                     ' type's CME.
                                     If _CD_CME_Devolucao > 0 Then
                                         _Codigo_Natureza = _CD_CME_Devolucao
                                         _Descricao_Natureza = RepositorioBaseEmpresarial.ObterInstancia.BuscarPorQuery(Of String)(String.Format("SELECT DS_CME FROM TBL_CME WHERE CD_CME = {0}", _CD_CME_Devolucao))
+                                    Else
+                                        _Codigo_Natureza = _Codigo_Natureza_Padrao
+                                        _Descricao_Natureza = _Descricao_Natureza_Padrao
                                     End If
 
                                     ' CD_LOTE is written only when it is numeric; otherwise the
@@ -221,6 +228,9 @@ Partial Public Class frm_NotaFiscal_Entrada
 
                             Application.DoEvents()
                         End With
+                        Finally
+                            If _Recordset.State = ObjectStateEnum.adStateOpen Then _Recordset.Close()
+                        End Try
                     End If
 
                     ' Also reached when Codigo_Pesquisado is not above 0; then no entry was
