@@ -365,6 +365,8 @@ Partial Public Class frm_NotaFiscal_Entrada
 
                         If X_Armazena_Novamente = True Then
 
+                            .Close()
+                            frm_Principal.st_Status.Text = "Pronto."
                             Cursor.Current = Cursors.Default
 
                             Exit Sub
@@ -377,6 +379,9 @@ Partial Public Class frm_NotaFiscal_Entrada
 
                                 MsgBox("Endereço FTP para Gravar Arquivos NF-e não está Configurado para a Filial Atual!" & vbNewLine & "Não é Possível Gravar/Disponibilizar o XML NF-e OnLine." & vbNewLine & "Verifique o Cadastro da Filial.", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, My.Application.Info.Title)
 
+                                .Close()
+                                frm_Principal.st_Status.Text = "Pronto."
+
                                 Cursor.Current = Cursors.Default
 
                                 Exit Sub
@@ -387,6 +392,9 @@ Partial Public Class frm_NotaFiscal_Entrada
 
                                 MsgBox("Usuário FTP para Gravar Arquivos NF-e não está Configurado para a Filial Atual!" & vbNewLine & "Não é Possível Gravar/Disponibilizar o XML NF-e OnLine." & vbNewLine & "Verifique o Cadastro da Filial.", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, My.Application.Info.Title)
 
+                                .Close()
+                                frm_Principal.st_Status.Text = "Pronto."
+
                                 Cursor.Current = Cursors.Default
 
                                 Exit Sub
@@ -396,6 +404,9 @@ Partial Public Class frm_NotaFiscal_Entrada
                             If IsDBNull(.Fields("DS_SENHA_FTP").Value) Then
 
                                 MsgBox("Senha FTP para Gravar Arquivos NF-e não está Configurado para a Filial Atual!" & vbNewLine & "Não é Possível Gravar/Disponibilizar o XML NF-e OnLine." & vbNewLine & "Verifique o Cadastro da Filial.", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, My.Application.Info.Title)
+
+                                .Close()
+                                frm_Principal.st_Status.Text = "Pronto."
 
                                 Cursor.Current = Cursors.Default
 
@@ -523,6 +534,9 @@ Partial Public Class frm_NotaFiscal_Entrada
                             ' or a null blob. Nothing is sent and the flag stays unset.
                             If Trim(X_Caminho) = "" Then
 
+                                .Close()
+                                frm_Principal.st_Status.Text = "Pronto."
+                                Cursor.Current = Cursors.Default
                                 Exit Sub
 
                             End If
@@ -559,10 +573,11 @@ Partial Public Class frm_NotaFiscal_Entrada
 
                             Try
 
-                                Dim requestStream As Stream = request.GetRequestStream()
-                                requestStream.Write(sourceStream, 0, sourceStream.Length)
-                                requestStream.Close()
-                                requestStream.Dispose()
+                                Using requestStream As Stream = request.GetRequestStream()
+                                    requestStream.Write(sourceStream, 0, sourceStream.Length)
+                                    requestStream.Close()
+                                    requestStream.Dispose()
+                                End Using
 
                             Catch ex As WebException
 
@@ -581,6 +596,9 @@ Partial Public Class frm_NotaFiscal_Entrada
 
                                 ' Leaving here skips the flag update below, which keeps a failed
                                 ' upload eligible for another attempt.
+                                .Close()
+                                frm_Principal.st_Status.Text = "Pronto."
+                                Cursor.Current = Cursors.Default
                                 Exit Sub
 
                             End Try
