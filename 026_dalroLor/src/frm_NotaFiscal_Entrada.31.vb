@@ -50,6 +50,7 @@ Partial Public Class frm_NotaFiscal_Entrada
                     End While
 
                     MsgBox("Atenção! Ordem de Serviço já Gerada com essa Nota!" & vbNewLine & "Código da Ordem de Serviço: " & ordemsExistente, vbExclamation, My.Application.Info.Title)
+                    rst.Close()
                     Exit Sub
                 End If
                 rst.Close()
@@ -123,9 +124,8 @@ Partial Public Class frm_NotaFiscal_Entrada
 
                 sSql = String.Empty
                 If rst_itens.RecordCount > 0 Then
-                    ' Rows are matched by position. The n-th row read copies the source item whose
-                    ' CD_ITEM is n, so item codes must run 1, 2, 3 and so on without gaps. The
-                    ' fields of rst_itens are never read; only the row count drives the loop.
+                    ' Each row read copies the source item with that row's CD_ITEM, so item codes
+                    ' may have gaps. Only CD_ITEM is read from rst_itens.
                     Dim itemOS As Long = 1
 
                     While Not rst_itens.EOF
@@ -205,10 +205,12 @@ Partial Public Class frm_NotaFiscal_Entrada
                                                     "ISNULL(VL_UNITARIO_MOEDA, 1), " &
                                                     "ISNULL(VL_TOTAL_MOEDA, 1)    " &
                                             " FROM DBO.SEL_COMPRAS_NOTAFISCAL_ENTRADA_ITENS " &
-                                            "WHERE CD_ENTRADA = " & lbl_Cod.Text & " AND CD_ITEM = " & itemOS)
+                                            "WHERE CD_ENTRADA = " & lbl_Cod.Text & " AND CD_ITEM = " & rst_itens.Fields("CD_ITEM").Value)
                         ConexaoBd.CnBanco.Execute("ALTER TABLE TBL_ORDEM_SERVICO_ITENS ENABLE TRIGGER TRG_TBL_ORDEM_SERVICO_ITENS_REGINSERIR")
                         ' Runs once per order, after that order's item is inserted.
                         ConexaoBd.CnBanco.Execute("SP_TOTAL_ORDEM_SERVICO " & cd_Ordem)
+
+                        Procedures.GravarMD5(String.Format("CD_ORDEM = {0}", cd_Ordem), "TBL_ORDEM_SERVICO_ITENS", "")
 
                         ' This builds the list for the final message, for example "101 - 102 -
                         ' 103" for three items.
@@ -225,8 +227,6 @@ Partial Public Class frm_NotaFiscal_Entrada
                 End If
                 rst_itens.Close()
                 rst_itens = Nothing
-
-                Procedures.GravarMD5(String.Format("CD_ORDEM = {0}", cd_Ordem), "TBL_ORDEM_SERVICO_ITENS", "")
 
                 frm_Principal.st_Status.Text = "Gravação Concluída com Sucesso."
 
