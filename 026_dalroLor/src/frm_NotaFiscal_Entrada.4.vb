@@ -276,8 +276,12 @@ Partial Public Class frm_NotaFiscal_Entrada
 
                         'Apaga As Parcelas dos Titulos Gerados nas PS
                         If .RecordCount > 0 Then
-                            Call Deleta_RegTabela("TBL_FINANCEIRO_TITULOS_APAGAR_PARCELAS", "CD_LANCAMENTO", .Fields("CD_LANCAMENTO").Value)
-                            cnBanco.Execute("DELETE FROM DBO.TBL_FINANCEIRO_TITULOS_APAGAR WHERE CD_LANCAMENTO = " & .Fields("CD_LANCAMENTO").Value)
+                            While Not .EOF
+                                Call Deleta_RegTabela("TBL_FINANCEIRO_TITULOS_APAGAR_PARCELAS", "CD_LANCAMENTO", .Fields("CD_LANCAMENTO").Value)
+                                cnBanco.Execute("DELETE FROM DBO.TBL_FINANCEIRO_TITULOS_APAGAR WHERE CD_LANCAMENTO = " & .Fields("CD_LANCAMENTO").Value)
+
+                                .MoveNext()
+                            End While
                         End If
 
                         ' Bills raised for the GNRE are removed as well, each with its
