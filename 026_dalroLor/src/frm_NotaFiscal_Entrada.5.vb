@@ -67,7 +67,7 @@ Partial Public Class frm_NotaFiscal_Entrada
             ' date; otherwise it is checked by entry date.
             If Nr_Metodo_Periodo_Contabil = 0 Then
 
-                If Get_Situacao_Periodo_Contabil_Fiscal(Codigo_Empresa, CInt(txt_Filial.Text), txt_DtEmissao.Text) Then
+                If IsNumeric(txt_Filial.Text) AndAlso Get_Situacao_Periodo_Contabil_Fiscal(Codigo_Empresa, CInt(txt_Filial.Text), txt_DtEmissao.Text) Then
 
                     Exit Sub
 
@@ -75,7 +75,7 @@ Partial Public Class frm_NotaFiscal_Entrada
 
             Else
 
-                If Get_Situacao_Periodo_Contabil_Fiscal(Codigo_Empresa, CInt(txt_Filial.Text), txt_DtEntrada.Text) Then
+                If IsNumeric(txt_Filial.Text) AndAlso Get_Situacao_Periodo_Contabil_Fiscal(Codigo_Empresa, CInt(txt_Filial.Text), txt_DtEntrada.Text) Then
 
                     Exit Sub
 
@@ -304,7 +304,7 @@ Partial Public Class frm_NotaFiscal_Entrada
 
             ' Discards pending field changes on the shared recordset, so a failed save does not
             ' leave a half-edited row behind.
-            TbNFEntrada.CancelUpdate()
+            If TbNFEntrada.State = ObjectStateEnum.adStateOpen AndAlso Not TbNFEntrada.BOF AndAlso Not TbNFEntrada.EOF Then TbNFEntrada.CancelUpdate()
 
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 
