@@ -65,10 +65,12 @@ Partial Public Class frm_NotaFiscal_Entrada
             Codigo_Pesquisado = 0
             Strsql = String.Empty
 
-            ' When no row comes back, only the buttons are reset. The controls keep whatever they
-            ' showed before.
+            ' When no row comes back, only the buttons, the loading indicator and the status bar
+            ' are reset. The controls keep whatever they showed before.
             If rs.RecordCount <= 0 Then
+                Loading_Principal(False)
                 Controla_Botoes(4)
+                frm_Principal.st_Status.Text = "Pronto."
                 Exit Sub
             End If
 
