@@ -260,10 +260,10 @@ Partial Public Class frm_NotaFiscal_Entrada
                                                                                 NrMetodoTituloVencidoFimSemana,
                                                                                 txt_FrPagto.Text, dataVencimento)
 
-                                ' And evaluates both sides, so txt_VlCotacao must hold a number
-                                ' even when no currency is set. The foreign amount is the value
-                                ' divided by the rate; for example, 500 at rate 5 stores 100.
-                                If IsNumeric(txt_Moeda.Text) And CDbl(txt_VlCotacao.Text) > 0 Then
+                                ' AndAlso reads txt_VlCotacao only when a currency is set. The
+                                ' foreign amount is the value divided by the rate; for example,
+                                ' 500 at rate 5 stores 100.
+                                If IsNumeric(txt_Moeda.Text) AndAlso CDbl(txt_VlCotacao.Text) > 0 Then
                                     ConexaoBd.CnBanco.Execute("INSERT INTO TBL_COMPRAS_NOTAFISCAL_ENTRADA_PARCELAS " &
                                                   "( " &
                                                    "CD_ENTRADA, " &
