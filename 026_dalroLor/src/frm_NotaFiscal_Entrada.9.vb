@@ -81,6 +81,7 @@ Partial Public Class frm_NotaFiscal_Entrada
                             ' Every path that settles instalments or creates an advance requires
                             ' the transfer flag.
                             If X_Transferencia_Financeira_Devolucao = True Then
+                                Try
                                 With Tb_Temp
                                     .ActiveConnection = ConexaoBd.CnBanco
                                     .CursorLocation = 3
@@ -211,7 +212,6 @@ Partial Public Class frm_NotaFiscal_Entrada
                                                     X_Vl_Pagamento = 0
                                                 End If
                                                 XBaixou = True
-                                            End If
 
                                             If X_Contabilizar Then
 
@@ -223,6 +223,8 @@ Partial Public Class frm_NotaFiscal_Entrada
                                                 Else
                                                     CnBanco.Execute("SP_CONTABIL_CONTABILIZAR " & CD_Lancamento_Receber & ", 6, " & CLng(txt_Filial.Text) & ", " & .Fields("NR_PARCELA").Value & ", " & Cd_Item_Devolucao)
                                                 End If
+
+                                            End If
 
                                             End If
 
@@ -273,6 +275,9 @@ Partial Public Class frm_NotaFiscal_Entrada
                                     End If
 
                                 End With
+                                Finally
+                                    If Tb_Temp.State = 1 Then Tb_Temp.Close()
+                                End Try
 
                                 Tb_Temp = Nothing
 
