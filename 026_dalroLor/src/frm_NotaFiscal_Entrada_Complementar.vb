@@ -300,7 +300,7 @@ Public Class frm_NotaFiscal_Entrada_Complementar
         Catch Ex As Exception
             ' CancelUpdate drops any pending AddNew or field edits so the recordset is not left in
             ' edit mode.
-            TbNFEntradaParcelas.CancelUpdate()
+            If TbNFEntradaParcelas.State = 1 AndAlso Not TbNFEntradaParcelas.BOF AndAlso Not TbNFEntradaParcelas.EOF Then TbNFEntradaParcelas.CancelUpdate()
             Call Trata_Erros(Ex.Message & vbNewLine &
                              "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
@@ -353,6 +353,7 @@ Public Class frm_NotaFiscal_Entrada_Complementar
             ' Besides setting the buttons, state 4 compares the screen snapshot with the previous
             ' one and writes the change log.
             Controla_Botoes(4)
+            Call Loading_Fim(False)
             '
             frm_Principal.st_Status.Text = "Pronto."
         Catch Ex As Exception
@@ -554,7 +555,7 @@ Public Class frm_NotaFiscal_Entrada_Complementar
                 .ActiveConnection = cnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
                 '
-                Ds_Sql = "SELECT * FROM DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA_COMPLEMENTARES WHERE (CD_ENTRADA = " & Me.ed_Entrada.Text & ")"
+                Ds_Sql = "SELECT * FROM DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA_COMPLEMENTARES WHERE (CD_ENTRADA = " & Me.ed_Entrada.Text & ") ORDER BY CD_ITEM"
                 Call Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, TbDisponibilidade, Ds_Sql)
                 Ds_Sql = String.Empty
                 '
