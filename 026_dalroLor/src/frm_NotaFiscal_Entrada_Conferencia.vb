@@ -287,8 +287,13 @@ Public Class frm_NotaFiscal_Entrada_Conferencia
                 End If
                 Loading_Inicia(False)
 
+                If Transacao_Iniciar(Me) = False Then Exit Sub
                 Call Deleta_RegTabela("TBL_COMPRAS_NOTAFISCAL_ENTRADA_CONFERENCIA_ITENS", "CD_CONFERENCIA", lbl_Cod.Text)
                 Call Deleta_Dados("TBL_COMPRAS_NOTAFISCAL_ENTRADA_CONFERENCIA", "(CD_CONFERENCIA = " & lbl_Cod.Text & ")")
+                Dim Cmd_Conferencia As New ADODB.Command With {.ActiveConnection = CnBanco, .CommandText = "SELECT COUNT(*) FROM DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA_CONFERENCIA WHERE CD_CONFERENCIA = ?"}
+                Cmd_Conferencia.Parameters.Append(Cmd_Conferencia.CreateParameter("", DataTypeEnum.adBigInt, ParameterDirectionEnum.adParamInput, 0, CLng(lbl_Cod.Text)))
+                If CLng(Cmd_Conferencia.Execute().Fields(0).Value) > 0 Then Call Transacao_Cancelar(Me) : Exit Sub
+                If Transacao_Finalizar(Me) = False Then Exit Sub
 
             Else
                 If MsgBox("Cancelar Cadastro?", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = MsgBoxResult.No Then
@@ -297,6 +302,7 @@ Public Class frm_NotaFiscal_Entrada_Conferencia
             End If
 
             Call Novo(2)
+            Call Loading_Fim(False)
 
             If txt_Codigo.Enabled = True Then txt_Codigo.Focus()
 
@@ -305,6 +311,11 @@ Public Class frm_NotaFiscal_Entrada_Conferencia
             End With
 
         Catch ex As Exception
+            Try
+                Call Transacao_Cancelar(Me)
+            Catch
+
+            End Try
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name)
         End Try
     End Sub
@@ -326,6 +337,8 @@ Public Class frm_NotaFiscal_Entrada_Conferencia
 
             If IsNumeric(txt_Documento.Text) = False Then
                 Provider_Erro(frm_Principal.ErrorProvider, txt_Documento, "Número do Documento é Obrigatório.", ErrorIconAlignment.MiddleLeft)
+            Else
+                Provider_Erro(frm_Principal.ErrorProvider, txt_Documento, "", ErrorIconAlignment.MiddleLeft)
             End If
 
             If IsNumeric(txt_Fornecedor.Text) = False Then
@@ -417,7 +430,7 @@ Public Class frm_NotaFiscal_Entrada_Conferencia
             End With
 
         Catch ex As Exception
-            TbConferencia.CancelUpdate()
+            If TbConferencia.State = 1 AndAlso Not TbConferencia.BOF AndAlso Not TbConferencia.EOF Then TbConferencia.CancelUpdate()
 
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name)
         End Try
@@ -454,6 +467,7 @@ Public Class frm_NotaFiscal_Entrada_Conferencia
                 Codigo_Pesquisado = Nothing
                 Sql = String.Empty
                 If .RecordCount <= 0 Then
+                    Call Loading_Fim(False)
                     Call Controla_Botoes(4)
                     Exit Sub
                 End If
@@ -503,6 +517,7 @@ Public Class frm_NotaFiscal_Entrada_Conferencia
             End If
 
             Call Controla_Botoes(4)
+            Call Loading_Fim(False)
 
             With frm_Principal
                 .st_Status.Text = "Pronto."
