@@ -335,7 +335,7 @@ Public Class frm_NotaFiscal_Entrada_Conferencia_Itens
             End If
             st_Status.Text = "Pronto."
         Catch exc As Exception
-            TbConferenciaItens.CancelUpdate()
+            If TbConferenciaItens.State = 1 AndAlso Not TbConferenciaItens.BOF AndAlso Not TbConferenciaItens.EOF Then TbConferenciaItens.CancelUpdate()
             Trata_Erros(exc.Message & vbNewLine & "Natureza do Evento: " & MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -368,6 +368,7 @@ Public Class frm_NotaFiscal_Entrada_Conferencia_Itens
             'SE NÃO ENCONTRAR O REGISTRO
             If TbConferenciaItens.RecordCount <= Nothing Then
                 Controla_Botoes(4)
+                Loading_Fim(False)
                 Exit Sub
             End If
 
@@ -813,7 +814,7 @@ Public Class frm_NotaFiscal_Entrada_Conferencia_Itens
                         .ActiveConnection = ConexaoBd.CnBanco
                         .CursorLocation = CursorLocationEnum.adUseClient
 
-                        ComandoBdSQL = "SELECT CD_MATERIAL, DS_MATERIAL, DS_ABREVIATURA FROM DBO.SEL_MATERIAIS WHERE (CD_MATERIAL = " & txt_Produto.Text & " OR CD_CODBARRA = '" & txt_Produto.Text & "') AND (X_ATIVO = 1) AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%' OR CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+                        ComandoBdSQL = "SELECT CD_MATERIAL, DS_MATERIAL, DS_ABREVIATURA FROM DBO.SEL_MATERIAIS WHERE (CD_MATERIAL = " & txt_Produto.Text & " OR CD_CODBARRA = '" & txt_Produto.Text & "') AND (X_ATIVO = 1) AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
                         Abrir_RecordSet(MethodInfo.GetCurrentMethod.Name, Me.Name, 0, TbProduto, ComandoBdSQL)
                         ComandoBdSQL = String.Empty
 
@@ -1054,6 +1055,7 @@ Public Class frm_NotaFiscal_Entrada_Conferencia_Itens
     End Sub
 
     Private Sub Importar_Produtos_Coletor(Ds_Arquivo As String)
+        Dim StreamReaderCsv As IO.StreamReader = Nothing
         Try
             If System.IO.File.Exists(Ds_Arquivo) = False Then
                 MsgBox("Arquivo de Importação da Contagem não Localizado!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
@@ -1065,7 +1067,7 @@ Public Class frm_NotaFiscal_Entrada_Conferencia_Itens
             Loading_Inicia(False)
             Dim Codigo As String = ""
             Dim Qtd_Coletor As String = ""
-            Dim StreamReaderCsv As IO.StreamReader = IO.File.OpenText(Ds_Arquivo)
+            StreamReaderCsv = IO.File.OpenText(Ds_Arquivo)
             Dim LinhaLida As String = StreamReaderCsv.ReadLine()
             Dim CancelarArgumentos As New System.ComponentModel.CancelEventArgs
             Dim DtAtual As String = Busca_DataHora_Servidor(4)
@@ -1085,7 +1087,7 @@ Public Class frm_NotaFiscal_Entrada_Conferencia_Itens
                         Dim strAux() As String = Split(LinhaLida, ",")
                         Codigo = strAux(0)
                         Qtd_Coletor = strAux(1)
-                        Qtd_Coletor = CDbl(Replace(Qtd_Coletor, ".", ","))
+                        If IsNumeric(Replace(Qtd_Coletor, ".", ",")) Then Qtd_Coletor = CDbl(Replace(Qtd_Coletor, ".", ","))
                     Else
                         Qtd_Coletor = Replace(Mid(LinhaLida, 1, 4), " ", "")
                         Codigo = Mid(LinhaLida, 5, 13)
@@ -1106,14 +1108,14 @@ Public Class frm_NotaFiscal_Entrada_Conferencia_Itens
                         With TbProduto
                             If .State = 1 Then .Close()
 
-                            ComandoBdSQL = "SELECT CD_MATERIAL, DS_MATERIAL FROM DBO.TBL_MATERIAIS WHERE (CD_MATERIAL = " & Codigo_Num & " OR CD_CODBARRA = '" & Codigo_Sql & "' OR CD_IDENTIFICACAO = '" & Codigo_Sql & "') AND (X_ATIVO = 1) AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%' OR CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+                            ComandoBdSQL = "SELECT CD_MATERIAL, DS_MATERIAL FROM DBO.TBL_MATERIAIS WHERE (CD_MATERIAL = " & Codigo_Num & " OR CD_CODBARRA = '" & Codigo_Sql & "' OR CD_IDENTIFICACAO = '" & Codigo_Sql & "') AND (X_ATIVO = 1) AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
                             Abrir_RecordSet(MethodInfo.GetCurrentMethod.Name, Me.Name, 0, TbProduto, ComandoBdSQL)
                             ComandoBdSQL = String.Empty
 
                             If X_Pesquisa_Cod_Identificacao_Vinculado = True Then
                                 If .RecordCount = 0 Then
                                     If .State = 1 Then .Close()
-                                    ComandoBdSQL = "SELECT CD_MATERIAL, DS_MATERIAL FROM DBO.TBL_MATERIAIS WHERE (CD_MATERIAL = " & Codigo_Num & " OR CD_CODBARRA = '" & Codigo_Sql & "' OR CD_IDENTIFICACAO = '" & Codigo_Sql & "'" & Get_Materiais_Codigo_Identificacao(Codigo, False, False) & ") AND (X_ATIVO = 1) AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%' OR CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+                                    ComandoBdSQL = "SELECT CD_MATERIAL, DS_MATERIAL FROM DBO.TBL_MATERIAIS WHERE (CD_MATERIAL = " & Codigo_Num & " OR CD_CODBARRA = '" & Codigo_Sql & "' OR CD_IDENTIFICACAO = '" & Codigo_Sql & "'" & Get_Materiais_Codigo_Identificacao(Codigo, False, False) & ") AND (X_ATIVO = 1) AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
                                     Abrir_RecordSet(MethodInfo.GetCurrentMethod.Name, Me.Name, 0, TbProduto, ComandoBdSQL)
                                     ComandoBdSQL = String.Empty
                                 End If
@@ -1132,9 +1134,11 @@ Public Class frm_NotaFiscal_Entrada_Conferencia_Itens
                         frm_Principal.st_Status.Text = "Aguarde... Gravando Item Conferência."
                         Application.DoEvents()
                         If .State = 1 Then .Close()
-                        Codigo_Num = If(IsNumeric(Codigo), Codigo, "NULL")
-                        ComandoBdSQL = "SELECT * FROM DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA_CONFERENCIA_ITENS WHERE (CD_CONFERENCIA = " & ed_Solicitacao.Text & ") AND (CD_MATERIAL = " & Codigo_Num & ")"
-                        .Open(ComandoBdSQL, , CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockPessimistic)
+                        Codigo_Num = If(Trim(Ds_Produto) <> "", "= " & Codigo, "IS NULL AND DS_MATERIAL = ?")
+                        ComandoBdSQL = "SELECT * FROM DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA_CONFERENCIA_ITENS WHERE (CD_CONFERENCIA = " & ed_Solicitacao.Text & ") AND (CD_MATERIAL " & Codigo_Num & ")"
+                        Dim Cmd_Item As New ADODB.Command With {.ActiveConnection = ConexaoBd.CnBanco, .CommandText = ComandoBdSQL}
+                        If Trim(Ds_Produto) = "" Then Cmd_Item.Parameters.Append(Cmd_Item.CreateParameter("", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, Math.Max(Len(Codigo), 1), Codigo))
+                        .Open(Cmd_Item, , CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockPessimistic)
                         ComandoBdSQL = String.Empty
 
                         'SE NÃO EXISTIR ENTÃO CRIA O CÓDIGO DO ITEM MANUALMENTE
@@ -1143,6 +1147,7 @@ Public Class frm_NotaFiscal_Entrada_Conferencia_Itens
                             .Fields("CD_USUARIO").Value = Codigo_Usuario
                             .Fields("CD_CONFERENCIA").Value = ed_Solicitacao.Text
                             .Fields("CD_ITEM").Value = Novo_Item
+                            Novo_Item = Novo_Item + 1
                             .Fields("CD_USUARIOAT").Value = Codigo_Usuario
                             If Trim(Ds_Produto) <> "" Then
                                 .Fields("CD_MATERIAL").Value = Codigo
@@ -1160,7 +1165,6 @@ Public Class frm_NotaFiscal_Entrada_Conferencia_Itens
                         .Update()
                     End With
                     txt_DescCampo = ""
-                    Novo_Item = Novo_Item + 1
                 End If
 
                 LinhaLida = StreamReaderCsv.ReadLine()
@@ -1176,6 +1180,7 @@ Public Class frm_NotaFiscal_Entrada_Conferencia_Itens
         Catch exc As Exception
             Trata_Erros(exc.Message & vbNewLine & "Natureza do Evento: " & MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
             Loading_Fim(False)
+            If StreamReaderCsv IsNot Nothing Then StreamReaderCsv.Close()
         End Try
     End Sub
 #End Region
