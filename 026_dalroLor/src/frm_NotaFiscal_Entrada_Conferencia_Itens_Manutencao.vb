@@ -283,6 +283,7 @@ Public Class frm_NotaFiscal_Entrada_Conferencia_Itens_Manutencao
 
         If .RecordCount <= 0 Then
           Controla_Botoes(4)
+          Procedures.Loading_Fim(False)
           Exit Sub
         End If
 
@@ -305,6 +306,7 @@ Public Class frm_NotaFiscal_Entrada_Conferencia_Itens_Manutencao
 
       Carrega_Dados_Cabecalho()
       Controla_Botoes(4)
+      Procedures.Loading_Fim(False)
 
       frm_Principal.st_Status.Text = "Pronto."
 
@@ -866,7 +868,7 @@ Public Class frm_NotaFiscal_Entrada_Conferencia_Itens_Manutencao
                 "CD_CODBARRA = '" & txt_Produto.Text & "') AND " +
                 "(X_ATIVO = 1) AND " +
                 "(CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR " +
-                "CD_FILIAL_MATERIAL LIKE '%;" + CStr(Codigo_Filial) + "%' OR CD_FILIAL_MATERIAL LIKE '%" + CStr(Codigo_Filial) + ";%')"
+                "CD_FILIAL_MATERIAL LIKE '%;" + CStr(Codigo_Filial) + "' OR CD_FILIAL_MATERIAL LIKE '" + CStr(Codigo_Filial) + ";%' OR CD_FILIAL_MATERIAL LIKE '%;" + CStr(Codigo_Filial) + ";%')"
 
           Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Tabela, Sql)
           Sql = String.Empty
@@ -1065,7 +1067,7 @@ Public Class frm_NotaFiscal_Entrada_Conferencia_Itens_Manutencao
       ed_Item.Text = dgv_Detalhamento.CurrentRow.Cells("CD_ITEM").Value
 
       Codigo_Pesquisado = dgv_Detalhamento.CurrentRow.Cells("CD_ITEM").Value
-      Controla_Botoes(4)
+      Localizar()
     Catch ex As Exception
       Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
     End Try
@@ -1119,6 +1121,8 @@ Public Class frm_NotaFiscal_Entrada_Conferencia_Itens_Manutencao
   End Sub
 
   Private Sub Importar_Produtos_Coletor(Ds_Arquivo As String)
+    Dim importarArquivo As StreamReader = Nothing
+    Dim Tb_Aux As Recordset = Nothing
     Try
 
       If Not File.Exists(Ds_Arquivo) Then
@@ -1136,7 +1140,7 @@ Public Class frm_NotaFiscal_Entrada_Conferencia_Itens_Manutencao
       Dim Codigo = ""
       Dim Quantidade = ""
 
-      Dim importarArquivo = File.OpenText(Ds_Arquivo)
+      importarArquivo = File.OpenText(Ds_Arquivo)
       Dim line = importarArquivo.ReadLine()
       Dim validado = New CancelEventArgs
 
@@ -1149,7 +1153,7 @@ Public Class frm_NotaFiscal_Entrada_Conferencia_Itens_Manutencao
       Dim CODIGO_ITEM As Long = Funcoes.Busca_MaxItem("CD_ITEM", "TBL_COMPRAS_NOTAFISCAL_ENTRADA_CONFERENCIA_ITENS",
                                                      "CD_CONFERENCIA = " & frm_NotaFiscal_Entrada_Conferencia.lbl_Cod.Text)
 
-      Dim Tb_Aux As New Recordset
+      Tb_Aux = New Recordset
 
       With Tb_Aux
         .ActiveConnection = ConexaoBd.CnBanco
@@ -1163,7 +1167,7 @@ Public Class frm_NotaFiscal_Entrada_Conferencia_Itens_Manutencao
             Codigo = array(0)
             Quantidade = array(1)
             Quantidade = Replace(Quantidade, ".", ",")
-            Quantidade = CDbl(Quantidade)
+            If IsNumeric(Quantidade) Then Quantidade = CDbl(Quantidade)
           Else
             Quantidade = Replace(Mid(line, 1, 4), " ", "")
             Codigo = Mid(line, 5, 13)
@@ -1189,7 +1193,7 @@ Public Class frm_NotaFiscal_Entrada_Conferencia_Itens_Manutencao
                     "WHERE (CD_MATERIAL = " + Codigo_Num + " OR CD_CODBARRA = '" + Codigo_Sql + "' OR CD_IDENTIFICACAO = '" + Codigo_Sql + "') AND " +
                     "(X_ATIVO = 1) AND " +
                     "(CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR " +
-                    "CD_FILIAL_MATERIAL LIKE '%;" + CStr(Codigo_Filial) + "%' OR CD_FILIAL_MATERIAL LIKE '%" + CStr(Codigo_Filial) + ";%')"
+                    "CD_FILIAL_MATERIAL LIKE '%;" + CStr(Codigo_Filial) + "' OR CD_FILIAL_MATERIAL LIKE '" + CStr(Codigo_Filial) + ";%' OR CD_FILIAL_MATERIAL LIKE '%;" + CStr(Codigo_Filial) + ";%')"
 
               Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Tb_Aux, Sql_Aux)
               Sql_Aux = String.Empty
@@ -1203,7 +1207,7 @@ Public Class frm_NotaFiscal_Entrada_Conferencia_Itens_Manutencao
                             "WHERE (CD_MATERIAL = " + Codigo_Num + " OR CD_CODBARRA = '" + Codigo_Sql + "' OR CD_IDENTIFICACAO = '" + Codigo_Sql + "'" + Funcoes.Get_Materiais_Codigo_Identificacao(Codigo) + ") AND " +
                             "(X_ATIVO = 1) AND " +
                             "(CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR " +
-                            "CD_FILIAL_MATERIAL LIKE '%;" + CStr(Codigo_Filial) + "%' OR CD_FILIAL_MATERIAL LIKE '%" + CStr(Codigo_Filial) + ";%')"
+                            "CD_FILIAL_MATERIAL LIKE '%;" + CStr(Codigo_Filial) + "' OR CD_FILIAL_MATERIAL LIKE '" + CStr(Codigo_Filial) + ";%' OR CD_FILIAL_MATERIAL LIKE '%;" + CStr(Codigo_Filial) + ";%')"
 
                   Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Tb_Aux, Sql_Aux)
                   Sql_Aux = String.Empty
@@ -1226,8 +1230,10 @@ Public Class frm_NotaFiscal_Entrada_Conferencia_Itens_Manutencao
             Sql_Aux = "SELECT * " +
                   "FROM DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA_CONFERENCIA_ITENS " +
                   "WHERE (CD_CONFERENCIA = " + ed_Solicitacao.Text + ") AND " +
-                  "(CD_MATERIAL = " + If(IsNumeric(Codigo), Codigo, "NULL") + ")"
-            .Open(Sql_Aux,, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockPessimistic, -1)
+                  "(CD_MATERIAL " + If(Trim(DsProduto) <> "", "= " & Codigo, "IS NULL AND DS_MATERIAL = ?") + ")"
+            Dim Cmd_Item As New ADODB.Command With {.ActiveConnection = ConexaoBd.CnBanco, .CommandText = Sql_Aux}
+            If Trim(DsProduto) = "" Then Cmd_Item.Parameters.Append(Cmd_Item.CreateParameter("", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, Math.Max(Len(Codigo), 1), Codigo))
+            .Open(Cmd_Item,, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockPessimistic, -1)
             Sql_Aux = String.Empty
 
             If .RecordCount <= 0 Then
@@ -1235,6 +1241,7 @@ Public Class frm_NotaFiscal_Entrada_Conferencia_Itens_Manutencao
               .Fields("CD_USUARIO").Value = Codigo_Usuario
               .Fields("CD_CONFERENCIA").Value = ed_Solicitacao.Text
               .Fields("CD_ITEM").Value = CODIGO_ITEM
+              CODIGO_ITEM += 1
               .Fields("CD_USUARIOAT").Value = Codigo_Usuario
               'verifica se ja existe descrição inserida no arquivo de coletor, se existir insere ela e carrega com valor
               If Trim(DsProduto) <> "" Then
@@ -1255,7 +1262,6 @@ Public Class frm_NotaFiscal_Entrada_Conferencia_Itens_Manutencao
           End With
 
           txt_DescCampo = ""
-          CODIGO_ITEM += 1
         End If
 
         line = importarArquivo.ReadLine()
@@ -1276,6 +1282,9 @@ Public Class frm_NotaFiscal_Entrada_Conferencia_Itens_Manutencao
       Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
 
       Procedures.Loading_Fim(False)
+
+      If Tb_Aux IsNot Nothing AndAlso Tb_Aux.State = 1 Then Tb_Aux.Close()
+      If importarArquivo IsNot Nothing Then importarArquivo.Close()
     End Try
   End Sub
 
