@@ -205,6 +205,7 @@ Public Class frm_NotaFiscal_Entrada_Importacao_Contagem
     ''' end.
     ''' </summary>
     Private Sub btn_Importar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Importar.Click
+        Dim PrimeiroItem As String = ""
         Try
             If Not IO.File.Exists(txt_Caminho_Arquivo.Text) Then
                 MsgBox("Arquivo de Importação dos Itens de Compra não Localizado!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
@@ -234,6 +235,7 @@ Public Class frm_NotaFiscal_Entrada_Importacao_Contagem
             Dim VlUnitario As String = ""
             Dim VlTotal As String = "0"
             Call Loading_Inicia(False)
+            PrimeiroItem = Item
             Dim ExisteCodAlmoxarifado As Boolean = False
             ' CODIGO_ALMOXARIFADO is optional. It is read only when the sheet has exactly six
             ' columns; otherwise the warehouse is stored as NULL.
@@ -254,7 +256,7 @@ Public Class frm_NotaFiscal_Entrada_Importacao_Contagem
                     ' QUANTIDADE 3 and VALOR_CUSTO 2,5 give 7,5. IsNumeric and the conversions
                     ' follow the current culture, which is why the layout asks for a comma as the
                     ' decimal separator.
-                    VlTotal = ds.Tables(0).Rows(r)("QUANTIDADE").ToString * CDbl(IIf(IsNumeric(ds.Tables(0).Rows(r)("VALOR_CUSTO").ToString), ds.Tables(0).Rows(r)("VALOR_CUSTO").ToString, 0))
+                    VlTotal = CDbl(IIf(IsNumeric(ds.Tables(0).Rows(r)("QUANTIDADE").ToString), ds.Tables(0).Rows(r)("QUANTIDADE").ToString, 0)) * CDbl(IIf(IsNumeric(ds.Tables(0).Rows(r)("VALOR_CUSTO").ToString), ds.Tables(0).Rows(r)("VALOR_CUSTO").ToString, 0))
                     If Not IsNumeric(VlTotal) Then VlTotal = 0
                     If Not IsNumeric(VlUnitario) Then VlUnitario = 0
                     Try
@@ -325,10 +327,12 @@ Public Class frm_NotaFiscal_Entrada_Importacao_Contagem
             Me.Close()
         Catch Ex As Exception
             Try
-                ' On any failure, every item of this entry is deleted, including items that
-                ' existed before the import. An error raised by that delete is ignored, so only
-                ' the original error is reported.
-                CnBanco.Execute("DELETE FROM DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA_ITENS WHERE CD_ENTRADA = " & frm_NotaFiscal_Entrada_Itens.ed_Entrada.Text)
+                ' On any failure, the items numbered from the first item of this import onwards
+                ' are deleted; items that existed before the import are kept. An error raised by
+                ' that delete is ignored, so only the original error is reported.
+                If IsNumeric(PrimeiroItem) Then
+                    CnBanco.Execute("DELETE FROM DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA_ITENS WHERE CD_ENTRADA = " & frm_NotaFiscal_Entrada_Itens.ed_Entrada.Text & " AND CD_ITEM >= " & CLng(PrimeiroItem))
+                End If
             Catch ExDeletar As Exception
             End Try
             Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
