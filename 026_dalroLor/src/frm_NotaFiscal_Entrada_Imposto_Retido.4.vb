@@ -204,7 +204,7 @@ Partial Public Class frm_NotaFiscal_Entrada_Imposto_Retido
         Catch ex As Exception
             ' Discards any pending AddNew or field edits so the recordset is not left mid-edit for
             ' the next save.
-            TbNFEntradaItens.CancelUpdate()
+            If TbNFEntradaItens.State <> ADODB.ObjectStateEnum.adStateClosed Then TbNFEntradaItens.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza Do Evento: " & Reflection.MethodBase.GetCurrentMethod.Name, Me.Name)
         End Try
     End Sub
