@@ -29,7 +29,10 @@ Partial Public Class frm_NotaFiscal_Entrada_Imposto_Retido
                 ' RecordCount can be -1 when the cursor cannot report a count, and that also takes
                 ' this path.
                 If .RecordCount <= 0 Then
+                    Carrega_Dados_Cabecalho()
                     Controla_Botoes(4)
+                    Loading_Fim(False)
+                    frm_Principal.st_Status.Text = "Pronto."
                     Exit Sub
                 End If
 
