@@ -163,8 +163,8 @@ Partial Public Class frm_NotaFiscal_Entrada_Imposto_Retido
             st_Status.Text = "Aguarde... Pesquisando Itens."
             Application.DoEvents()
 
-            ' Paired with Loading_Fim below. An exception in between reaches the Catch without
-            ' Loading_Fim being called.
+            ' Paired with Loading_Fim below. An exception in between reaches the Catch, where
+            ' Trata_Erros ends the loading state.
             Call Loading_Inicia(False)
 
             Call Set_Data_Pesquisa(vsql, oDs, "SEL_COMPRAS_NOTAFISCAL_ENTRADA_RETIDO", 0)
@@ -206,16 +206,15 @@ Partial Public Class frm_NotaFiscal_Entrada_Imposto_Retido
     ''' Example: items 2, 5 and 9 become 1, 2 and 3. Each UPDATE finds its row by the old CD_ITEM.
     ''' </summary>
     Private Sub Atualiza_Item()
+        Dim T_NFEntradaItens As New ADODB.Recordset
         Try
-            Dim T_NFEntradaItens As New ADODB.Recordset
             Dim vsql As String
             With T_NFEntradaItens
                 .ActiveConnection = CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
 
-                ' The SELECT has no ORDER BY, so the new numbering follows the order the server
-                ' returns.
-                vsql = "SELECT * FROM DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA_RETIDO WHERE (CD_ENTRADA = " & CLng(ed_Entrada.Text) & ")"
+                ' ORDER BY CD_ITEM makes the new numbering follow ascending item order.
+                vsql = "SELECT * FROM DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA_RETIDO WHERE (CD_ENTRADA = " & CLng(ed_Entrada.Text) & ") ORDER BY CD_ITEM"
                 'Chama a procedure de abertura de conexoes
                 Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, T_NFEntradaItens, vsql)
 
@@ -240,6 +239,7 @@ Partial Public Class frm_NotaFiscal_Entrada_Imposto_Retido
                 T_NFEntradaItens = Nothing
             End With
         Catch ex As Exception
+            If T_NFEntradaItens IsNot Nothing AndAlso T_NFEntradaItens.State = 1 Then T_NFEntradaItens.Close()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name,
                              Me.Name, Nothing)
         End Try
