@@ -188,10 +188,8 @@ Partial Public Class frm_NotaFiscal_Entrada_Imposto_Retido
                         txt_IRRF.Text = tb_NatEstoque.Fields("CD_IMPOSTO_RETIDO_IRRF").Value
                     End If
 
-                    ' A zero rate is shown blank, not as "0". A Null rate makes CDbl throw. The
-                    ' handler then reports the error, the fields below keep their earlier text,
-                    ' and .Close below is skipped.
-                    If CDbl(tb_NatEstoque.Fields("VL_VARIACAO_IRRF").Value) = 0 Then
+                    ' A zero or Null rate is shown blank, not as "0".
+                    If Not IsNumeric(tb_NatEstoque.Fields("VL_VARIACAO_IRRF").Value) OrElse CDbl(tb_NatEstoque.Fields("VL_VARIACAO_IRRF").Value) = 0 Then
                         txt_Imposto_IRRF.Text = ""
                     Else
                         txt_Imposto_IRRF.Text = tb_NatEstoque.Fields("VL_VARIACAO_IRRF").Value
@@ -203,7 +201,7 @@ Partial Public Class frm_NotaFiscal_Entrada_Imposto_Retido
                         txt_PIS.Text = tb_NatEstoque.Fields("CD_IMPOSTO_RETIDO_PIS").Value
                     End If
 
-                    If CDbl(tb_NatEstoque.Fields("VL_VARIACAO_PIS").Value) = 0 Then
+                    If Not IsNumeric(tb_NatEstoque.Fields("VL_VARIACAO_PIS").Value) OrElse CDbl(tb_NatEstoque.Fields("VL_VARIACAO_PIS").Value) = 0 Then
                         txt_Imposto_PIS.Text = ""
                     Else
                         txt_Imposto_PIS.Text = tb_NatEstoque.Fields("VL_VARIACAO_PIS").Value
@@ -215,7 +213,7 @@ Partial Public Class frm_NotaFiscal_Entrada_Imposto_Retido
                         txt_Cofins.Text = tb_NatEstoque.Fields("CD_IMPOSTO_RETIDO_COFINS").Value
                     End If
 
-                    If CDbl(tb_NatEstoque.Fields("VL_VARIACAO_COFINS").Value) = 0 Then
+                    If Not IsNumeric(tb_NatEstoque.Fields("VL_VARIACAO_COFINS").Value) OrElse CDbl(tb_NatEstoque.Fields("VL_VARIACAO_COFINS").Value) = 0 Then
                         txt_Imposto_Cofins.Text = ""
                     Else
                         txt_Imposto_Cofins.Text = tb_NatEstoque.Fields("VL_VARIACAO_COFINS").Value
@@ -227,7 +225,7 @@ Partial Public Class frm_NotaFiscal_Entrada_Imposto_Retido
                         txt_CSLL.Text = tb_NatEstoque.Fields("CD_IMPOSTO_RETIDO_CSLL").Value
                     End If
 
-                    If CDbl(tb_NatEstoque.Fields("VL_VARIACAO_CSLL").Value) = 0 Then
+                    If Not IsNumeric(tb_NatEstoque.Fields("VL_VARIACAO_CSLL").Value) OrElse CDbl(tb_NatEstoque.Fields("VL_VARIACAO_CSLL").Value) = 0 Then
                         txt_Imposto_CSLL.Text = ""
                     Else
                         txt_Imposto_CSLL.Text = tb_NatEstoque.Fields("VL_VARIACAO_CSLL").Value
@@ -351,10 +349,10 @@ Partial Public Class frm_NotaFiscal_Entrada_Imposto_Retido
         Try
             If txt_VlBase_ISSQN.Text = txt_DescCampo Then Exit Sub
 
-            ' Comparing the text with 0 converts it to a number. Empty text cannot convert, so the
-            ' Catch runs and the ISSQN value is not recalculated. The error icon is cleared only
+            ' Comparing the text with 0 converts it to a number. Empty or non-numeric text is not
+            ' compared, and the ISSQN value is still recalculated. The error icon is cleared only
             ' for a positive base, unlike INSS, which clears it for any value.
-            If txt_VlBase_ISSQN.Text > 0 Then
+            If IsNumeric(txt_VlBase_ISSQN.Text) AndAlso CDbl(txt_VlBase_ISSQN.Text) > 0 Then
                 Provider_Erro(frm_Principal.ErrorProvider, txt_VlBase_ISSQN, "", ErrorIconAlignment.MiddleLeft)
             End If
 
