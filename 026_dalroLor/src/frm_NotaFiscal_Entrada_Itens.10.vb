@@ -140,9 +140,9 @@ Partial Public Class frm_NotaFiscal_Entrada_Itens
                 ' RecordCount is a real count here.
                 .CursorLocation = 3
 
-                ' There is no ORDER BY, so the new numbers 1..n follow whatever order the server
-                ' returns the rows in.
-                SqlUpdate = "SELECT * FROM DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA_ITENS WHERE (CD_ENTRADA = " & codigoEntrada & ")"
+                ' Rows come in CD_ITEM order, so the new numbers 1..n keep the existing item
+                ' order and no row is renumbered onto a number still in use.
+                SqlUpdate = "SELECT * FROM DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA_ITENS WHERE (CD_ENTRADA = " & codigoEntrada & ") ORDER BY CD_ITEM"
                 Call Procedures.Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, ADODBRecordsetUpdate, SqlUpdate)
                 SqlUpdate = String.Empty
 
@@ -314,9 +314,13 @@ Partial Public Class frm_NotaFiscal_Entrada_Itens
                         lbl_NrQuantidade_Convertida.Visible = False
                         lbl_VlUnitario_Convertido.Visible = False
                         Nr_Fator_Conversao = 0
+                        .Close()
+                        st_Status.Text = "Pronto."
                         Exit Sub
                     End If
                 Else
+                    .Close()
+                    st_Status.Text = "Pronto."
                     txt_Unidade_Conversao.Text = ""
                     lbl_Unidade_Conversao.Text = ""
                     lbl_NrQuantidade_Convertida.Text = 0
@@ -419,6 +423,8 @@ Partial Public Class frm_NotaFiscal_Entrada_Itens
                     lbl_NrQuantidade_Convertida.Visible = False
                     lbl_VlUnitario_Convertido.Visible = False
                     Nr_Fator_Conversao = 0
+                    .Close()
+                    st_Status.Text = "Pronto."
                     Exit Sub
                 End If
 
