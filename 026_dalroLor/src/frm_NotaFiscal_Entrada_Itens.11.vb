@@ -272,7 +272,7 @@ Partial Public Class frm_NotaFiscal_Entrada_Itens
                 End If
 
                 e.Cancel = Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider)
-                AbrirDesdobramentoDeCustos(e)
+                If Not e.Cancel Then AbrirDesdobramentoDeCustos(e)
 
             End If
 
@@ -344,7 +344,7 @@ Partial Public Class frm_NotaFiscal_Entrada_Itens
                     "CD_MATERIAL, DS_MATERIAL, CD_NCM, CD_CONTA_CONTABIL_DESPESA, CD_HISTORICO_DESPESA, " +
                     "DS_HISTORICO_DESPESA, DS_ABREVIATURA, NR_MARGEM_SITUACAO_TRIBUTARIA, VL_CUSTO_REPOSICAO, CD_UNIDADE, X_CONTROLE_ESTOQUE_LOTE " +
                     "FROM DBO.SEL_MATERIAIS " +
-                    "WHERE (X_ATIVO = 1) AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '{0}' OR CD_FILIAL_MATERIAL LIKE '%;{1}%' OR CD_FILIAL_MATERIAL LIKE '%{2};%') {3}",
+                    "WHERE (X_ATIVO = 1) AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '{0}' OR CD_FILIAL_MATERIAL LIKE '%;{1}' OR CD_FILIAL_MATERIAL LIKE '{2};%' OR CD_FILIAL_MATERIAL LIKE '%;{1};%') {3}",
                     Variaveis.Codigo_Filial, Variaveis.Codigo_Filial, Variaveis.Codigo_Filial,
                     IIf(notaFiscalServico, "AND X_SERVICO = 1", ""))
 
@@ -363,6 +363,7 @@ Partial Public Class frm_NotaFiscal_Entrada_Itens
             If IsNothing(produto) = False Then
 
                 With produto
+                    Try
 
                     If CBool(.Fields("X_CONTROLE_ESTOQUE_LOTE").Value) = True Then
                         txt_Lote.Enabled = True
@@ -430,7 +431,9 @@ Partial Public Class frm_NotaFiscal_Entrada_Itens
                         End If
                     End If
 
+                    Finally
                     .Close()
+                    End Try
 
                 End With
                 produto = Nothing
@@ -517,6 +520,7 @@ Partial Public Class frm_NotaFiscal_Entrada_Itens
                         "(X_ATIVO = 1)"
 
                     Abrir_RecordSet(MethodBase.GetCurrentMethod().Name, Me.Name, 0, X_RecordSet, X_SQLQuery)
+                    Try
 
                     X_SQLQuery = String.Empty
 
@@ -566,7 +570,9 @@ Partial Public Class frm_NotaFiscal_Entrada_Itens
                     End If
 
 
+                    Finally
                     .Close()
+                    End Try
 
                 End With
                 X_RecordSet = Nothing
