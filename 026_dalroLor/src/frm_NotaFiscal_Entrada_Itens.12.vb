@@ -273,7 +273,7 @@ Partial Public Class frm_NotaFiscal_Entrada_Itens
 
             ' The default warehouse is taken only when its code is numeric. The code is kept as a
             ' String.
-            If IsNumeric(dba_Pesquisa.Fields("CD_ALMOXARIFADO_PADRAO").Value) Then
+            If dba_Pesquisa.RecordCount > 0 AndAlso IsNumeric(dba_Pesquisa.Fields("CD_ALMOXARIFADO_PADRAO").Value) Then
                 Cod_Almoxarifado_Padrao = dba_Pesquisa.Fields("CD_ALMOXARIFADO_PADRAO").Value
                 Ds_Almoxarifado_Padrao = dba_Pesquisa.Fields("DS_ALMOXARIFADO_PADRAO").Value
             End If
