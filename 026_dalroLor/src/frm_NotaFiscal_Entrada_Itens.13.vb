@@ -184,6 +184,10 @@ Partial Public Class frm_NotaFiscal_Entrada_Itens
     Private Sub txt_PrDesconto_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_PrDesconto.Validating
         If txt_PrDesconto.Text <> txt_DescCampo Then
             Formata_Campos()
+            If CDbl(txt_PrDesconto.Text) > 100 Then
+                MsgBox("Percentual do Desconto não pode ser Maior que o Valor Total", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                txt_PrDesconto.Text = 0
+            End If
             ' Keeps the discount value in step with the percentage, as value = total × percent /
             ' 100. With a total of 250.00 and 10 percent, the value becomes 25.00. Formata_Campos
             ' runs before the text is read and again after the value is written.
@@ -218,7 +222,7 @@ Partial Public Class frm_NotaFiscal_Entrada_Itens
             Else
                 ' Goes the other way, as percent = value / total × 100, so both fields agree
                 ' whichever one was edited. For example, 25.00 / 250.00 × 100 = 10.
-                txt_PrDesconto.Text = (CDbl(txt_VlDesconto.Text) / CDbl(ed_VlTotal.Text) * 100)
+                txt_PrDesconto.Text = If(CDbl(ed_VlTotal.Text) = 0, 0.0, CDbl(txt_VlDesconto.Text) / CDbl(ed_VlTotal.Text) * 100)
                 Formata_Campos()
             End If
         End If
