@@ -158,11 +158,11 @@ Partial Public Class frm_NotaFiscal_Entrada_Itens
         ' to the base computed by ObterValorTotalBaseIcms.
         Dim TotalValorBase As Decimal = If(CDbl(ed_TotalVlBase_ICMSSubst.Text) = 0, CDec(ObterValorTotalBaseIcms), CDbl(ed_TotalVlBase_ICMSSubst.Text))
 
-        ' The numerator always adds txt_VlFcpSt and txtValorFCP, whichever pair of boxes was
-        ' passed in; only the result is written to porcentagemFcp. Example: (12 + 12.2) / 1210 *
+        ' The numerator is the amount in the box passed in as valorFcp; the result is written to
+        ' porcentagemFcp. Example: 24.2 / 1210 *
         ' 100 = 2.
         porcentagemFcp.Text =
-            (CDbl(txt_VlFcpSt.Text) + CDbl(txtValorFCP.Text)) / TotalValorBase * 100
+            CDbl(valorFcp.Text) / TotalValorBase * 100
 
         Call Formata_Campos()
     End Sub
