@@ -21,21 +21,14 @@ Partial Public Class frm_NotaFiscal_Entrada_Itens
 
             Formata_Campos()
 
+            Dim Zera_Frete As Boolean = False
             If Verifica_Frete() Then
                 If MsgBox("Os Valores de Frete Conhecimento, Frete NF, Valor de Desconto, Valor de Outras e Seguro serão Apagados devido o Calculo do Rateio?" & vbCr &
                           "Confirma Operação?",
                           vbQuestion + vbYesNo + vbDefaultButton2, My.Application.Info.Title) = vbNo Then
                     Exit Sub
                 Else
-                    ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA SET AL_ICMS_FRETEAP = 0, VL_FRETEAP = 0, VL_FRETENF = 0, VL_SEGURO = 0, VL_OUTRAS = 0, VL_OUTRAS_DESPESAS = 0, VL_DESCONTO = 0 " &
-                               "WHERE CD_ENTRADA = " & ed_Entrada.Text)
-                    frm_NotaFiscal_Entrada.txt_VlFrete_Conhecimento.Text = "0,00"
-                    frm_NotaFiscal_Entrada.txt_VlFrete_NF.Text = "0,00"
-                    frm_NotaFiscal_Entrada.txt_VlOutras.Text = "0,00"
-                    frm_NotaFiscal_Entrada.txt_VlOutras_Despesas.Text = "0,00"
-                    frm_NotaFiscal_Entrada.txt_VlSeguro.Text = "0,00"
-                    frm_NotaFiscal_Entrada.txt_VlDesconto.Text = "0,00"
-                    frm_NotaFiscal_Entrada.txt_AliquotaICMS_Conhecimento_Frete.Text = "0,00"
+                    Zera_Frete = True
                 End If
             End If
 
@@ -89,6 +82,18 @@ Partial Public Class frm_NotaFiscal_Entrada_Itens
                 Exit Sub
             Else
                 Call Formata_Campos()
+            End If
+
+            If Zera_Frete Then
+                ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA SET AL_ICMS_FRETEAP = 0, VL_FRETEAP = 0, VL_FRETENF = 0, VL_SEGURO = 0, VL_OUTRAS = 0, VL_OUTRAS_DESPESAS = 0, VL_DESCONTO = 0 " &
+                           "WHERE CD_ENTRADA = " & ed_Entrada.Text)
+                frm_NotaFiscal_Entrada.txt_VlFrete_Conhecimento.Text = "0,00"
+                frm_NotaFiscal_Entrada.txt_VlFrete_NF.Text = "0,00"
+                frm_NotaFiscal_Entrada.txt_VlOutras.Text = "0,00"
+                frm_NotaFiscal_Entrada.txt_VlOutras_Despesas.Text = "0,00"
+                frm_NotaFiscal_Entrada.txt_VlSeguro.Text = "0,00"
+                frm_NotaFiscal_Entrada.txt_VlDesconto.Text = "0,00"
+                frm_NotaFiscal_Entrada.txt_AliquotaICMS_Conhecimento_Frete.Text = "0,00"
             End If
 
             '14 - Inicia Gravação (Novo Registro)
@@ -366,7 +371,7 @@ Partial Public Class frm_NotaFiscal_Entrada_Itens
             st_Status.Text = "Pronto."
             Exit Sub
         Catch ex As Exception
-            TbNFEntradaItens.CancelUpdate()
+            If TbNFEntradaItens.State = 1 AndAlso Not TbNFEntradaItens.BOF AndAlso Not TbNFEntradaItens.EOF Then TbNFEntradaItens.CancelUpdate()
             Trata_Erros(ex.Message & vbCrLf &
                         "Natureza do Evento: " &
                         System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
