@@ -52,7 +52,7 @@ Partial Public Class frm_NotaFiscal_Entrada_Itens
             Codigo_Pesquisado = 0
             sql = String.Empty
 
-            If IsNumeric(TbNFEntradaItens.Fields("CD_MATERIAL").Value) Then
+            If TbNFEntradaItens.RecordCount > 0 AndAlso IsNumeric(TbNFEntradaItens.Fields("CD_MATERIAL").Value) Then
                 X_Unidade_Inteira = Get_Unidade_Inteira(CStr(TbNFEntradaItens.Fields("CD_MATERIAL").Value))
             End If
 
