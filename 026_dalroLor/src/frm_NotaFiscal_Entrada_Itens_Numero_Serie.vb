@@ -281,20 +281,23 @@ Public Class frm_NotaFiscal_Entrada_Itens_Numero_Serie
             System.Windows.Forms.Application.DoEvents()
             ' Three duplicate checks, and any one of them rejects the serial. The first is the
             ' same serial on any entrada with CD_STATUS 2 in this company and branch. The second
-            ' is the same serial on this entrada, whatever its status. The third is the same
+            ' is the same serial on another row of this entrada, whatever its status. The third is the same
             ' NR_SERIE in TBL_MATERIAIS_KARDEX_ARMAMENTO_SERIE for this company and branch.
             ' Apostrophes are doubled before the value goes inside the quoted literal.
+            Dim Serie_Verificada As String = RemoverCaracteresEspeciais(Me.txt_Serie.Text.Trim, New Char() {ControlChars.Cr, ControlChars.Tab})
+            Dim Filtro_Proprio As String = ""
+            If IsNumeric(lbl_Cod.Text) Then Filtro_Proprio = " AND NOT (SERIE.CD_ITEM = " & CLng(frm_NotaFiscal_Entrada_Itens.ed_Item.Text) & " AND SERIE.CD_ID = " & CLng(lbl_Cod.Text) & ")"
             If Funcoes.Busca_Count("TBL_COMPRAS_NOTAFISCAL_ENTRADA_ITENS_NUMEROS_SERIE AS SERIE " &
                                     "INNER JOIN TBL_COMPRAS_NOTAFISCAL_ENTRADA AS CABECALHO " &
                                     "ON SERIE.CD_ENTRADA = CABECALHO.CD_ENTRADA",
                                     String.Format("SERIE.DS_NR_SERIE = '{0}' AND CABECALHO.CD_STATUS = 2 AND CABECALHO.CD_EMPRESA = {1} AND CABECALHO.CD_FILIAL = {2}",
-                                                  txt_Serie.Text.Replace("'", "''"), Codigo_Empresa, Codigo_Filial)) > 0 OrElse
+                                                  Serie_Verificada.Replace("'", "''"), Codigo_Empresa, Codigo_Filial)) > 0 OrElse
                                                   Funcoes.Busca_Count("TBL_COMPRAS_NOTAFISCAL_ENTRADA_ITENS_NUMEROS_SERIE AS SERIE " &
                                                                       "INNER JOIN TBL_COMPRAS_NOTAFISCAL_ENTRADA AS CABECALHO " &
                                                                       "ON SERIE.CD_ENTRADA = CABECALHO.CD_ENTRADA",
                                                               String.Format("SERIE.DS_NR_SERIE = '{0}' AND CABECALHO.CD_ENTRADA = {1}  AND CABECALHO.CD_EMPRESA = {2} AND CABECALHO.CD_FILIAL = {3}",
-                                                                            txt_Serie.Text.Replace("'", "''"), CLng(frm_NotaFiscal_Entrada_Itens.ed_Entrada.Text), Codigo_Empresa, Codigo_Filial)) > 0 OrElse
-                                                  Funcoes.Busca_Count("TBL_MATERIAIS_KARDEX_ARMAMENTO_SERIE", String.Format("NR_SERIE = '{0}' AND CD_EMPRESA = {1} AND CD_FILIAL = {2}", txt_Serie.Text.Replace("'", "''"), Codigo_Empresa, Codigo_Filial)) > 0 Then
+                                                                            Serie_Verificada.Replace("'", "''"), CLng(frm_NotaFiscal_Entrada_Itens.ed_Entrada.Text), Codigo_Empresa, Codigo_Filial) & Filtro_Proprio) > 0 OrElse
+                                                  Funcoes.Busca_Count("TBL_MATERIAIS_KARDEX_ARMAMENTO_SERIE", String.Format("NR_SERIE = '{0}' AND CD_EMPRESA = {1} AND CD_FILIAL = {2}", Serie_Verificada.Replace("'", "''"), Codigo_Empresa, Codigo_Filial)) > 0 Then
                 MsgBox("JÁ EXISTE UMA SÉRIE INFORMADA COM O VALOR ATUAL!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                 ' Nothing is written on a duplicate, and the serial field is cleared for the next
                 ' value.
@@ -337,8 +340,8 @@ Public Class frm_NotaFiscal_Entrada_Itens_Numero_Serie
                 .Fields("DS_MATERIAL").Value = frm_NotaFiscal_Entrada_Itens.lbl_Produto.Text
                 .Fields("DS_UNIDADE").Value = frm_NotaFiscal_Entrada_Itens.lbl_Unidade.Text
                 .Fields("NR_QUANTIDADE_COMPRA").Value = CDbl(frm_NotaFiscal_Entrada_Itens.txt_NrQuantidade.Text)
-                ' The stored value is trimmed and has CR and tab characters removed, while the
-                ' duplicate checks above compare the text as typed.
+                ' The stored value is trimmed and has CR and tab characters removed, the same
+                ' value the duplicate checks above compare.
                 .Fields("DS_NR_SERIE").Value = RemoverCaracteresEspeciais(Me.txt_Serie.Text.Trim, New Char() {ControlChars.Cr, ControlChars.Tab})
                 If Trim(txt_CNPJ_Importador.Text) <> "" Then
                     .Fields("NR_CNPJ_IMPORTADOR").Value = Me.txt_CNPJ_Importador.Text
@@ -371,7 +374,7 @@ Public Class frm_NotaFiscal_Entrada_Itens_Numero_Serie
         Catch ex As Exception
             ' CancelUpdate drops a pending AddNew or edit, so a failed save does not leave TbSerie
             ' mid-edit for the next Gravar.
-            TbSerie.CancelUpdate()
+            If TbSerie.State = 1 AndAlso Not TbSerie.BOF AndAlso Not TbSerie.EOF Then TbSerie.CancelUpdate()
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -526,7 +529,7 @@ Public Class frm_NotaFiscal_Entrada_Itens_Numero_Serie
             Dim Bs_Pesquisa As New BindingSource
             Dim strSQL As String = "SELECT * FROM DBO.SEL_COMPRAS_NOTAFISCAL_ENTRADA_ITENS_NUMEROS_SERIE WHERE " &
                                    "(CD_ENTRADA = " & CLng(Me.ed_Entrada.Text) & ") AND (CD_ITEM = " & CLng(frm_NotaFiscal_Entrada_Itens.ed_Item.Text) & ") " &
-                                   "ORDER BY CD_ITEM"
+                                   "ORDER BY CD_ID"
             st_Status.Text = "Aguarde... Pesquisando Itens."
             System.Windows.Forms.Application.DoEvents()
             Loading_Inicia(False)
@@ -572,8 +575,8 @@ Public Class frm_NotaFiscal_Entrada_Itens_Numero_Serie
     End Sub
     Private Sub frm_NotaFiscal_Entrada_Itens_Numero_Serie_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Try
-            ' Nr_Total_Itens_NF holds the item's NR_QUANTIDADE as read at load. The converted
-            ' quantity is not used here.
+            ' Nr_Total_Itens_NF holds the item's quantity as read at load, the converted one when
+            ' the item has a conversion unit.
             If dgv_Detalhamento.RowCount < Nr_Total_Itens_NF Then
                 If MsgBox("A Quantidade de Números de Série Cadastradas é Inferior a Quantidade de Produtos da Nota Fiscal!" & Chr(13) &
                           "Confirma Fechar Cadastro de Séries?", MsgBoxStyle.Question + vbYesNo + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = vbNo Then e.Cancel = True : Exit Sub
@@ -694,6 +697,9 @@ Public Class frm_NotaFiscal_Entrada_Itens_Numero_Serie
             ' The total is read once at load, for the close warning. CInt rounds a fractional sum.
             Nr_Total_Itens_NF = CInt(Sum_Campo_Tabela("NR_QUANTIDADE", "TBL_COMPRAS_NOTAFISCAL_ENTRADA_ITENS",
                                 "(CD_ENTRADA = " & CLng(frm_NotaFiscal_Entrada_Itens.ed_Entrada.Text) & ") AND (CD_ITEM = " & CLng(frm_NotaFiscal_Entrada_Itens.ed_Item.Text) & ")"))
+            If frm_NotaFiscal_Entrada_Itens.txt_Unidade_Conversao.Text <> "" Then
+                Nr_Total_Itens_NF = CInt(frm_NotaFiscal_Entrada_Itens.lbl_NrQuantidade_Convertida.Text)
+            End If
 
             Dim Ds_Pesquisa As New DataSet
 
