@@ -246,7 +246,9 @@ Public Class frm_NotaFiscal_Entrada_Itens_Qualificar_Fornecedor
         Catch Except As Exception
             ' Discards the field values buffered on the Recordset, so a failed save does not leave
             ' pending edits behind for the next Update.
-            TbSerie.CancelUpdate()
+            If TbSerie.State = 1 AndAlso Not TbSerie.BOF AndAlso Not TbSerie.EOF Then
+                TbSerie.CancelUpdate()
+            End If
             Trata_Erros(Except.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -268,6 +270,7 @@ Public Class frm_NotaFiscal_Entrada_Itens_Qualificar_Fornecedor
                 'CASO NAO EXISTA O REGISTRO SOLICITADO É FEITO O TRATAMENTO ABAIXO
                 If .RecordCount <= 0 Then
                     Controla_Botoes(4)
+                    Loading_Fim(False)
                     Exit Sub
                 End If
                 ' This is the reverse of the mapping in Gravar: the stored score is used directly
@@ -305,6 +308,7 @@ Public Class frm_NotaFiscal_Entrada_Itens_Qualificar_Fornecedor
                     lbl_UsuarioAt.Text = .Fields("DS_LOGINAT").Value
                 End If
             End With
+            Loading_Fim(False)
             Carrega_Dados_Cabecalho()
             Controla_Botoes(4)
             frm_Principal.st_Status.Text = "Pronto."
