@@ -307,7 +307,9 @@ Partial Public Class frm_NotaFiscal_Entrada_Parcelas
 
         Catch ex As Exception
             ' Drops pending field edits so the recordset is not left in edit mode after a failure.
-            TbNFEntradaParcelas.CancelUpdate()
+            If TbNFEntradaParcelas.State = 1 AndAlso
+                Not TbNFEntradaParcelas.BOF AndAlso Not TbNFEntradaParcelas.EOF Then _
+                TbNFEntradaParcelas.CancelUpdate()
             Call Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " + System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
