@@ -220,7 +220,8 @@ Partial Public Class frm_NotaFiscal_Entrada_Parcelas
                 .CursorLocation = CursorLocationEnum.adUseClient
 
                 SQL = "SELECT * FROM DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA_PARCELAS " &
-                      "WHERE (CD_ENTRADA = " & CLng(Val(ed_Entrada.Text)) & ")"
+                      "WHERE (CD_ENTRADA = " & CLng(Val(ed_Entrada.Text)) & ") " &
+                      "ORDER BY NR_PARCELA"
 
                 Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, TbTemp, SQL)
 
@@ -290,7 +291,7 @@ Partial Public Class frm_NotaFiscal_Entrada_Parcelas
                 ' If any payable for this entry already exists, the method returns before
                 ' inserting either the header or its installments. This keeps repeated saves from
                 ' creating duplicate payables.
-                If .RecordCount > 0 Then Exit Sub
+                If .RecordCount > 0 Then .Close() : Exit Sub
 
                 If .RecordCount = 0 Then
 
@@ -427,7 +428,7 @@ Partial Public Class frm_NotaFiscal_Entrada_Parcelas
 
                 ' This is the same guard as for payables. One cash-book entry per purchase entry,
                 ' keyed by CD_NOTA_ENTRADA, and later calls add nothing.
-                If .RecordCount > 0 Then Exit Sub
+                If .RecordCount > 0 Then .Close() : Exit Sub
 
                 If .RecordCount = 0 Then
 
@@ -445,7 +446,7 @@ Partial Public Class frm_NotaFiscal_Entrada_Parcelas
                                     " DT_CADASTRO, DT_ATUALIZACAO, " &
                                     "'Lancamento Automático Nota de Compra a Vista', " &
                                     "DS_OBS, NR_DOCUMENTO, VL_TOTAL, CD_ENTRADA FROM DBO.SEL_GERA_CAIXA_NOTAS_ENTRADA " &
-                                    "WHERE CD_LANCAMENTO = " & CLng(Val(ed_Entrada.Text)))
+                                    "WHERE CD_ENTRADA = " & CLng(Val(ed_Entrada.Text)))
 
                 End If
 
