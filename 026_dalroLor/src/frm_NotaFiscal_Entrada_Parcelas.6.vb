@@ -295,9 +295,9 @@ Partial Public Class frm_NotaFiscal_Entrada_Parcelas
                     txt_CodBarrasBoleto.Focus()
 
                 ElseIf Not util.validaCodigoBarras(txt_CodBarrasBoleto.Text) Then
-                    ' Shows the result of verificarDigito alongside the rejection message. Unlike
-                    ' the branches above, this one does not return focus to the field.
+                    ' Shows the result of verificarDigito alongside the rejection message.
                     MsgBox("Código de Barras inválido." & vbNewLine & util.verificarDigito(txt_CodBarrasBoleto.Text), vbInformation, My.Application.Info.Title)
+                    txt_CodBarrasBoleto.Focus()
                 End If
 
             Else
@@ -485,9 +485,10 @@ Partial Public Class frm_NotaFiscal_Entrada_Parcelas
         dacsLinhaDigitavel.Add(LinhaDigitavel.Substring(35, 1))
         dacsLinhaDigitavel.Add(LinhaDigitavel.Substring(47, 1))
 
-        ' Each block is checked on its own with Mod10, whatever modulus the general digit used.
+        ' Each block is checked on its own with the same modulus as the general digit.
         For i = 0 To 3
-            If Not dacsLinhaDigitavel(i).Equals(Utilidades.Mod10(blocos(i)).ToString) Then
+            Dim dacBloco As String = If(Funcoes.Contains(identificadorValorModulo, {8L, 9L}), Utilidades.Mod11(blocos(i), 9).ToString, Utilidades.Mod10(blocos(i)).ToString)
+            If Not dacsLinhaDigitavel(i).Equals(dacBloco) Then
                 Return False
             End If
         Next
