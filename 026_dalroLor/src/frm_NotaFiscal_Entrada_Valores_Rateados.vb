@@ -79,19 +79,19 @@ Public Class frm_NotaFiscal_Entrada_Valores_Rateados
 
                 Case "frm_Outras_Notas"
 
-                    If Not IsNumeric(ed_VlFreteAp_Outras_NF.Text) Then ed_VlFreteAp.Text = CStr(0)
-                    If Not IsNumeric(ed_VlFrete_Outras_NF.Text) Then ed_VlFreteNF.Text = CStr(0)
-                    If Not IsNumeric(ed_VlDesconto_Outras_NF.Text) Then ed_VlDesconto.Text = CStr(0)
-                    If Not IsNumeric(ed_VlFreteFOB_Outras_NF.Text) Then ed_VlOutras_Despesas.Text = CStr(0)
-                    If Not IsNumeric(ed_VlOutros_Outras_NF.Text) Then ed_VlOutros.Text = CStr(0)
-                    If Not IsNumeric(ed_VlSeguro_Outras_NF.Text) Then ed_VlSeguro.Text = CStr(0)
+                    If Not IsNumeric(ed_VlFreteAp_Outras_NF.Text) Then ed_VlFreteAp_Outras_NF.Text = CStr(0)
+                    If Not IsNumeric(ed_VlFrete_Outras_NF.Text) Then ed_VlFrete_Outras_NF.Text = CStr(0)
+                    If Not IsNumeric(ed_VlDesconto_Outras_NF.Text) Then ed_VlDesconto_Outras_NF.Text = CStr(0)
+                    If Not IsNumeric(ed_VlFreteFOB_Outras_NF.Text) Then ed_VlFreteFOB_Outras_NF.Text = CStr(0)
+                    If Not IsNumeric(ed_VlOutros_Outras_NF.Text) Then ed_VlOutros_Outras_NF.Text = CStr(0)
+                    If Not IsNumeric(ed_VlSeguro_Outras_NF.Text) Then ed_VlSeguro_Outras_NF.Text = CStr(0)
 
-                    If Not IsNumeric(ed_VlFreteAp_Dif_Outras_NF.Text) Then ed_VlFreteAp.Text = CStr(0)
-                    If Not IsNumeric(ed_VlFrete_Dif_Outras_NF.Text) Then ed_VlFreteNF.Text = CStr(0)
-                    If Not IsNumeric(ed_VlDesconto_Dif_Outras_NF.Text) Then ed_VlDesconto.Text = CStr(0)
-                    If Not IsNumeric(ed_VlFreteFOB_Dif_Outras_NF.Text) Then ed_VlOutras_Despesas.Text = CStr(0)
-                    If Not IsNumeric(ed_VlOutros_Dif_Outras_NF.Text) Then ed_VlOutros.Text = CStr(0)
-                    If Not IsNumeric(ed_VlSeguro_Dif_Outras_NF.Text) Then ed_VlSeguro.Text = CStr(0)
+                    If Not IsNumeric(ed_VlFreteAp_Dif_Outras_NF.Text) Then ed_VlFreteAp_Dif_Outras_NF.Text = CStr(0)
+                    If Not IsNumeric(ed_VlFrete_Dif_Outras_NF.Text) Then ed_VlFrete_Dif_Outras_NF.Text = CStr(0)
+                    If Not IsNumeric(ed_VlDesconto_Dif_Outras_NF.Text) Then ed_VlDesconto_Dif_Outras_NF.Text = CStr(0)
+                    If Not IsNumeric(ed_VlFreteFOB_Dif_Outras_NF.Text) Then ed_VlFreteFOB_Dif_Outras_NF.Text = CStr(0)
+                    If Not IsNumeric(ed_VlOutros_Dif_Outras_NF.Text) Then ed_VlOutros_Dif_Outras_NF.Text = CStr(0)
+                    If Not IsNumeric(ed_VlSeguro_Dif_Outras_NF.Text) Then ed_VlSeguro_Dif_Outras_NF.Text = CStr(0)
 
                     ed_VlFreteAp_Outras_NF.Text = Format(CDbl(ed_VlFreteAp_Outras_NF.Text), Formato_Casas_Decimais)
                     ed_VlFrete_Outras_NF.Text = Format(CDbl(ed_VlFrete_Outras_NF.Text), Formato_Casas_Decimais)
@@ -202,12 +202,11 @@ Public Class frm_NotaFiscal_Entrada_Valores_Rateados
     End Function
 
     Private Sub Carrega_Totais_Cabecalho()
+        Dim RecordTotal As New ADODB.Recordset
         Try
             Dim Sql As String = ""
 
             Loading_Inicia(False)
-
-            Dim RecordTotal As New ADODB.Recordset
 
             With RecordTotal
                 .ActiveConnection = CnBanco
@@ -255,6 +254,8 @@ Public Class frm_NotaFiscal_Entrada_Valores_Rateados
 
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza Do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            If RecordTotal.State = ADODB.ObjectStateEnum.adStateOpen Then RecordTotal.Close()
         End Try
     End Sub
 
@@ -409,6 +410,7 @@ Public Class frm_NotaFiscal_Entrada_Valores_Rateados
 
     Private Sub dgv_Pesquisa_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Pesquisa.EditingControlShowing
         Try
+            RemoveHandler e.Control.KeyPress, AddressOf Grid_Validar_Valores_KEyPress
             AddHandler e.Control.KeyPress, AddressOf Grid_Validar_Valores_KEyPress
 
         Catch ex As Exception
@@ -585,6 +587,8 @@ Public Class frm_NotaFiscal_Entrada_Valores_Rateados
         Try
             If cmbOpcoesRateio.SelectedIndex <> 2 Then
                 RecalcularValores()
+                Formatar_Grid()
+                Grid_Validar_Valores()
             End If
 
             Select Case frm_Chamou
@@ -684,7 +688,7 @@ Public Class frm_NotaFiscal_Entrada_Valores_Rateados
                                         "WHERE CD_NOTA = " & frm_Outras_Notas.lbl_Cod.Text & " AND " & _
                                         "CD_ITEM = " & dgv_Pesquisa.Rows(I).Cells("CD_ITEM").Value & " AND CD_MATERIAL = " & dgv_Pesquisa.Rows(I).Cells("CD_MATERIAL").Value)
 
-                        CnBanco.Execute("EXEC SP_CALCULA_IMPOSTOS_COMPRAS_NOTA_ENTRADA " & frm_NotaFiscal_Entrada.lbl_Cod.Text & ", " & dgv_Pesquisa.Rows(I).Cells("CD_ITEM").Value & ", " _
+                        CnBanco.Execute("EXEC SP_CALCULA_IMPOSTOS_NOTAS_EMITIDAS " & frm_Outras_Notas.lbl_Cod.Text & ", " & dgv_Pesquisa.Rows(I).Cells("CD_ITEM").Value & ", " _
                                 & dgv_Pesquisa.Rows(I).Cells("CD_CME").Value & ", " & dgv_Pesquisa.Rows(I).Cells("CD_MATERIAL").Value)
 
                         GravarMD5($"CD_NOTA = {frm_Outras_Notas.lbl_Cod.Text} AND CD_ITEM = {dgv_Pesquisa.Rows(I).Cells("CD_ITEM").Value} AND CD_MATERIAL = {dgv_Pesquisa.Rows(I).Cells("CD_MATERIAL").Value}", "TBL_NOTAS_EMITIDAS_ITENS", "")
