@@ -7,9 +7,10 @@ Partial Public Class frm_Notas_Faturamento
 
     Private Sub Cancela_Relacionamentos(ByVal Cod_Lancamento As String, ByVal Origem As Long)
 
+        Dim Tb_Pendencias As New ADODB.Recordset
+
         Try
 
-            Dim Tb_Pendencias As New ADODB.Recordset
             Dim SQL_Busca_Pendencias As String = ""
 
             With Tb_Pendencias
@@ -137,6 +138,12 @@ Partial Public Class frm_Notas_Faturamento
         Catch ex As Exception
 
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+
+        Finally
+
+            If Tb_Pendencias IsNot Nothing AndAlso Tb_Pendencias.State = Global.ADODB.ObjectStateEnum.adStateOpen Then
+                Tb_Pendencias.Close()
+            End If
 
         End Try
 
