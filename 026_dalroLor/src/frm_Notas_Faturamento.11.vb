@@ -31,19 +31,21 @@ Partial Public Class frm_Notas_Faturamento
                 Sql = String.Empty
 
                 If .RecordCount > 0 Then
-                    ' With Information style the box shows only OK, so the entry is opened
-                    ' whatever the user intends.
-                    MsgBox("REGISTRO DUPLICADO." & Chr(13) & "Deseja Visualizar o Lançamento?", MsgBoxStyle.Information, My.Application.Info.Title)
-                    Application.DoEvents()
-                    If txt_Codigo.Enabled = True Then
-                        txt_Codigo.Focus()
+                    ' The box asks Yes or No, and the entry is opened only
+                    ' when the user answers Yes.
+                    If MsgBox("REGISTRO DUPLICADO." & Chr(13) & "Deseja Visualizar o Lançamento?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, My.Application.Info.Title) = MsgBoxResult.Yes Then
+                        Application.DoEvents()
+                        If txt_Codigo.Enabled = True Then
+                            txt_Codigo.Focus()
+                        End If
+                        ' When several invoices match, only the first returned row is opened.
+                        Codigo_Pesquisado = .Fields("CD_LANCAMENTO").Value
+                        Localizar()
                     End If
-                    ' When several invoices match, only the first returned row is opened.
-                    Codigo_Pesquisado = .Fields("CD_LANCAMENTO").Value
-                    Localizar()
                 Else
                     .Close()
                     Rst = Nothing
+                    frm_Principal.st_Status.Text = "Pronto."
                     Exit Sub
                 End If
 
@@ -60,9 +62,9 @@ Partial Public Class frm_Notas_Faturamento
         Try
             If Not IsNumeric(txt_Moeda.Text) Then Exit Sub
 
-            ' The count includes zero or negative rates. The lookup keeps positive ones, newest
+            ' The count and the lookup keep positive rates only; the lookup takes the newest
             ' first: dated rates 5.2 then 0 give 5.2.
-            If Busca_Count("TBL_FINANCEIRO_MOEDAS_COTACAO", "CD_MOEDA = " & txt_Moeda.Text & "  ") > 0 Then
+            If Busca_Count("TBL_FINANCEIRO_MOEDAS_COTACAO", "VL_COTACAO > 0 AND CD_MOEDA = " & txt_Moeda.Text & "  ") > 0 Then
                 txt_VlCotacao.Text = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "VL_COTACAO", "TBL_FINANCEIRO_MOEDAS_COTACAO", "VL_COTACAO > 0 AND CD_MOEDA = " & txt_Moeda.Text, "TOP 1 VL_COTACAO", " ORDER BY DT_COTACAO DESC ")
             Else
                 ' A currency with no rates converts one to one.
