@@ -18,8 +18,8 @@ Partial Public Class frm_Notas_Faturamento
 
 
     Private Sub Copiar_Registro()
-        Dim Rst As ADODB.Recordset
-        Dim Rst_Conversao As ADODB.Recordset
+        Dim Rst As ADODB.Recordset = Nothing
+        Dim Rst_Conversao As ADODB.Recordset = Nothing
         Dim Sqll As String
 
         Try
@@ -313,6 +313,9 @@ Partial Public Class frm_Notas_Faturamento
             ' No transaction is begun in this method, so rows inserted before a failure are
             ' not rolled back here. The status bar also keeps its last progress text.
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            If Rst IsNot Nothing AndAlso Rst.State = 1 Then Rst.Close()
+            If Rst_Conversao IsNot Nothing AndAlso Rst_Conversao.State = 1 Then Rst_Conversao.Close()
         End Try
 
     End Sub
