@@ -83,6 +83,7 @@ Partial Public Class frm_Notas_Faturamento
             If Busca_Count("TBL_EMPRESAS_FILIAIS_SERIE_NOTAS", "CD_EMPRESA = " & Codigo_Empresa & " AND CD_FILIAL = " & Codigo_Filial & " AND X_ATIVO = 1") <= 0 Then
                 MsgBox("Nenhuma Série de Nota Fiscal esta Vinculada para a Filial Atual.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                 Me.Dispose()
+                Exit Sub
             End If
 
             Select Case frm_Nome
@@ -174,10 +175,10 @@ Partial Public Class frm_Notas_Faturamento
                     X_Transportador_Obrigatorio = dT_Config_Fatur.Tables(0).Rows(0).Item("X_OBRIGATORIO_TRANSPORTADOR").ToString
                     X_Veiculo_Obrigatorio = dT_Config_Fatur.Tables(0).Rows(0).Item("X_OBRIGATORIO_VEICULO").ToString
                     X_Validar_Credito_Pedido_Importado = dT_Config_Fatur.Tables(0).Rows(0).Item("X_VALIDAR_CREDITO_PEDIDO_IMPORTADO").ToString
-                    If IsDBNull(dT_Config_Fatur.Tables(0).Rows(0).Item("DS_MARCA").ToString) = False Then
+                    If IsDBNull(dT_Config_Fatur.Tables(0).Rows(0).Item("DS_MARCA")) = False Then
                         Desc_Marca = dT_Config_Fatur.Tables(0).Rows(0).Item("DS_MARCA").ToString
                     End If
-                    If IsDBNull(dT_Config_Fatur.Tables(0).Rows(0).Item("DS_ESPECIE").ToString) = False Then
+                    If IsDBNull(dT_Config_Fatur.Tables(0).Rows(0).Item("DS_ESPECIE")) = False Then
                         Desc_Especie = dT_Config_Fatur.Tables(0).Rows(0).Item("DS_ESPECIE").ToString
                     End If
                     X_Alertar_Volume_Nota_Esta_Zerado = dT_Config_Fatur.Tables(0).Rows(0).Item("X_ALERTAR_VOLUME_NOTA_ESTA_ZERADO").ToString
