@@ -75,6 +75,8 @@ Partial Public Class frm_Notas_Faturamento
                 Loop
             End If
 
+            rs.Close()
+            rs = Nothing
             Return listaItens
 
         Catch ex As Exception
@@ -140,6 +142,8 @@ Partial Public Class frm_Notas_Faturamento
                         MsgBox("VALOR MENOR QUE MÍNIMO PERMITIDO!", vbExclamation + vbOKOnly, My.Application.Info.Title)
 
                         Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_VlDesconto, "Desconto não permitido.", ErrorIconAlignment.MiddleLeft)
+                        TbItens.Close()
+                        TbItens = Nothing
                         Return False
                     ElseIf (CDbl(TbItens.Fields("VL_TOTAL").Value) - Math.Round(Vl_Total_Desconto, 2)) < TbItens.Fields("VL_MINIMO_VENDA").Value Then
                         ' The list holds CD_MATERIAL, not CD_ITEM, so a material on several lines
