@@ -43,11 +43,13 @@ Partial Public Class frm_Notas_Faturamento
                 ' NR_TIPO_EMPRESA is read into two variables of different types, Long and Integer.
                 ' CLng and CBool throw on a DBNull column, and an empty result throws on field
                 ' access; either way control goes to the catch.
-                Cod_Tipo_Empresa = CLng(.Fields("NR_TIPO_EMPRESA").Value)
-                UsaControleLotes = CBool(.Fields("X_USA_CONTROLE_LOTES").Value)
-                TipoEmpresa = CInt(.Fields("NR_TIPO_EMPRESA").Value)
-
-                .Close()
+                Try
+                    Cod_Tipo_Empresa = CLng(.Fields("NR_TIPO_EMPRESA").Value)
+                    UsaControleLotes = CBool(.Fields("X_USA_CONTROLE_LOTES").Value)
+                    TipoEmpresa = CInt(.Fields("NR_TIPO_EMPRESA").Value)
+                Finally
+                    If .State <> 0 Then .Close()
+                End Try
 
             End With
             Tabela = Nothing
