@@ -457,6 +457,8 @@ Partial Public Class frm_Notas_Faturamento
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Transportador_Redespacho, "Transportador não está ativo", ErrorIconAlignment.MiddleLeft)
                         txt_Transportador_Redespacho.Focus()
                         e.Cancel = True
+                        RdoTRD.Close()
+                        RdoTRD = Nothing
                         Exit Sub
                     End If
                     lbl_Transportador_Redespacho.Text = RdoTRD.Fields("DS_ENTIDADE").Value
