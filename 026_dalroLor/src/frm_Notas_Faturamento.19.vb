@@ -43,6 +43,7 @@ Partial Public Class frm_Notas_Faturamento
                     Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, 0, RsAux, WsSql)
                     WsSql = String.Empty
                     With RsAux
+                        Try
                         If .RecordCount > 0 Then
                             ' These values are kept as strings and go through implicit numeric
                             ' conversion at each step. Parsing and formatting therefore follow
@@ -142,7 +143,9 @@ Partial Public Class frm_Notas_Faturamento
                                 txt_OBS.Text = "Valor Base Icms Substituição: " & Format(CDbl(Vl_Base_GNRE_ST), "Standard") & " Valor Icms Substituição: " & Format(CDbl(VL_GNRE_ST), "Standard")
                             End If
                         End If
+                        Finally
                         .Close()
+                        End Try
                     End With
                     ' The recordset is closed above and released here; a new one is created on
                     ' each click.
@@ -170,17 +173,17 @@ Partial Public Class frm_Notas_Faturamento
                         .CursorLocation = CursorLocationEnum.adUseClient
                     End With
 
-                    ' Each row's bases are quantity times the branch's and the client's unit
-                    ' guide price. Example: 10 × 100 = 1000.
-                    WsSql = "SELECT (NR_QUANTIDADE * VL_UNITARIO_PAUTA_FILIAL) AS VL_BASE_ORIGEM, (NR_QUANTIDADE * VL_UNITARIO_PAUTA_ENTIDADE) AS VL_BASE_DESTINO " & _
+                    ' The bases are the sums over all items of quantity times the branch's and
+                    ' the client's unit guide price. Example: 10 × 100 = 1000.
+                    WsSql = "SELECT SUM(NR_QUANTIDADE * VL_UNITARIO_PAUTA_FILIAL) AS VL_BASE_ORIGEM, SUM(NR_QUANTIDADE * VL_UNITARIO_PAUTA_ENTIDADE) AS VL_BASE_DESTINO " & _
                         "FROM DBO.TBL_NOTAS_FATURAMENTO_ITENS " & _
-                        "WHERE CD_LANCAMENTO = " & lbl_Cod.Text
+                        "WHERE CD_LANCAMENTO = " & lbl_Cod.Text & " HAVING COUNT(*) > 0"
 
                     Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, 0, RsAux, WsSql)
                     WsSql = String.Empty
                     With RsAux
-                        ' Only the record the cursor sits on (the first) is used. Further
-                        ' items do not contribute to the note.
+                        ' The query returns one row with the totals of all items, or no
+                        ' row when the invoice has no items.
                         If .RecordCount > 0 Then
                             ' Unlike type 3, this branch replaces whatever was in txt_OBS
                             ' rather than appending.
