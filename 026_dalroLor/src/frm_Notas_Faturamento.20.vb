@@ -356,6 +356,8 @@ Partial Public Class frm_Notas_Faturamento
 
     Private Sub btn_Limpar_Zerar_Quantidade_Entrega_Click(sender As Object, e As EventArgs) Handles btn_Limpar_Zerar_Quantidade_Entrega.Click
         Try
+            If Not IsNumeric(lbl_Cod.Text) Then Exit Sub
+
             ' frm_Chamou tells the authorization form what is being authorized. The process goes
             ' on only if X_Autorizou_Credito ends up True.
             frm_Chamou = Me.Name & "_Zerar_Quantidade_Entrega"
