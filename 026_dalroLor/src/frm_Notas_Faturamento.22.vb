@@ -12,6 +12,8 @@ Partial Public Class frm_Notas_Faturamento
     ''' to txt_DescCampo.
     ''' </summary>
     Private Function Verifica_Estoque_Itens_NF() As Boolean
+        Dim X_RecordSet As ADODB.Recordset = Nothing
+        Dim RecordSet As ADODB.Recordset = Nothing
         Try
             Dim X_Codigo_CME As Long = 0
             Dim X_Codigo_Produto As Long = 0
@@ -30,7 +32,7 @@ Partial Public Class frm_Notas_Faturamento
             X_Texto_Alerta = ""
             X_Estoque_Ok = False
 
-            Dim X_RecordSet As New ADODB.Recordset
+            X_RecordSet = New ADODB.Recordset
             Dim X_Comando As String = ""
 
             With X_RecordSet
@@ -117,7 +119,7 @@ Partial Public Class frm_Notas_Faturamento
                         frm_Principal.st_Status.Text = "Aguarde... Verificando Estoque Disponível."
                         Application.DoEvents()
 
-                        Dim RecordSet As New ADODB.Recordset
+                        RecordSet = New ADODB.Recordset
 
                         With RecordSet
                             .ActiveConnection = CnBanco
@@ -349,6 +351,13 @@ Partial Public Class frm_Notas_Faturamento
             ' An error stops the loop where it happened, so rows already inserted for this user
             ' remain in the temporary table.
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, "", Nothing)
+        Finally
+            If RecordSet IsNot Nothing AndAlso RecordSet.State = ADODB.ObjectStateEnum.adStateOpen Then
+                RecordSet.Close()
+            End If
+            If X_RecordSet IsNot Nothing AndAlso X_RecordSet.State = ADODB.ObjectStateEnum.adStateOpen Then
+                X_RecordSet.Close()
+            End If
         End Try
 
     End Function
