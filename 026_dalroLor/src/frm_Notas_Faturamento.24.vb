@@ -713,8 +713,11 @@ Partial Public Class frm_Notas_Faturamento
 
         Catch ex As Exception
 
-            ' Exceptions are swallowed. The caller only sees False, and the status bar keeps
-            ' whatever text it had when the failure happened.
+            ' The exception message is shown, the status bar is cleared and the caller sees False.
+            frm_Principal.st_Status.Text = ""
+
+            MsgBox(ex.Message, vbCritical + vbOKOnly, My.Application.Info.Title)
+
             Consulta_Situacao_Lote_NFSE_WS = False
 
         End Try
