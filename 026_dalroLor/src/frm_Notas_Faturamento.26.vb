@@ -151,17 +151,23 @@ Partial Public Class frm_Notas_Faturamento
                 If Not Armamento.ImgDocumentoIdentificacao Is Nothing Then
                     Using ms = New MemoryStream(Armamento.ImgDocumentoIdentificacao)
                         Img = System.Drawing.Image.FromStream(ms)
+                        Using Img
+                            Using ImgBitmap As New System.Drawing.Bitmap(Img)
+                                _repArmamento.GravarImagens(ImgBitmap, Armamento.Codigo, "IM_COPIA_DOCUMENTO_IDENTIFICACAO")
+                            End Using
+                        End Using
                     End Using
-                    Dim ImgBitmap As New System.Drawing.Bitmap(Img)
-                    _repArmamento.GravarImagens(ImgBitmap, Armamento.Codigo, "IM_COPIA_DOCUMENTO_IDENTIFICACAO")
                 End If
 
                 If Not Armamento.ImgRegistro Is Nothing Then
                     Using ms = New MemoryStream(Armamento.ImgRegistro)
                         Img = System.Drawing.Image.FromStream(ms)
+                        Using Img
+                            Using ImgBitmap As New System.Drawing.Bitmap(Img)
+                                _repArmamento.GravarImagens(ImgBitmap, Armamento.Codigo, "IM_COPIA_REGISTRO")
+                            End Using
+                        End Using
                     End Using
-                    Dim ImgBitmap As New System.Drawing.Bitmap(Img)
-                    _repArmamento.GravarImagens(ImgBitmap, Armamento.Codigo, "IM_COPIA_REGISTRO")
                 End If
             Next
 
