@@ -1207,6 +1207,8 @@ Partial Public Class frm_Notas_Faturamento
             Call Trata_Erros(TratarErroRetornoCertificadoDigital(ex.Message) & vbNewLine &
             "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Localizar()
+        Finally
+            Call Loading_Fim(False)
         End Try
 
     End Function
