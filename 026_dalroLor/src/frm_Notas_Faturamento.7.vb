@@ -702,7 +702,7 @@ Partial Public Class frm_Notas_Faturamento
 
             RecalcularFcpItensNota(LongValue(TbNotaFaturamento.Fields("CD_LANCAMENTO"), 0).ToString, txt_Cliente.Text, True)
 
-            _reformaTributariaServico.CalcularTotaisCabecalho("TBL_NOTAS_FATURAMENTO", txt_Codigo.Text, txt_Cliente.Text)
+            _reformaTributariaServico.CalcularTotaisCabecalho("TBL_NOTAS_FATURAMENTO", LongValue(TbNotaFaturamento.Fields("CD_LANCAMENTO"), 0).ToString, txt_Cliente.Text)
 
             _notaFiscalVendaServico.RecalcularImpostos(CType(LongValue(TbNotaFaturamento.Fields("CD_LANCAMENTO"), 0), Integer))
 
@@ -736,7 +736,7 @@ Partial Public Class frm_Notas_Faturamento
         Catch ex As Exception
             ' CancelUpdate discards only the field edits still pending. The romaneio reset and any
             ' steps that already finished after Update stay as they are.
-            TbNotaFaturamento.CancelUpdate()
+            If TbNotaFaturamento.State = 1 Then TbNotaFaturamento.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodInfo.GetCurrentMethod().Name,
                         Name, Nothing)
         End Try
