@@ -76,8 +76,9 @@ Partial Public Class frm_Notas_Faturamento
     ''' the key unchanged.
     ''' </summary>
     Private Sub atualizarNrChaveNfe()
+        Dim cmd As Recordset = Nothing
         Try
-            Dim cmd As New Recordset
+            cmd = New Recordset
             Dim CnpjFilial As String = _filialRepositorio.RetornarCnpjFilial(Codigo_Empresa, Codigo_Filial)
 
             ' FORMAT gives the emission date as 8 digits, which the key's date width of 8 expects.
@@ -116,6 +117,8 @@ Partial Public Class frm_Notas_Faturamento
             comandoAtualizacao.Execute()
         Catch ex As Exception
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
+        Finally
+            If cmd IsNot Nothing AndAlso cmd.State = 1 Then cmd.Close()
         End Try
     End Sub
 
