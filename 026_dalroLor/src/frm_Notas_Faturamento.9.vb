@@ -27,6 +27,10 @@ Partial Public Class frm_Notas_Faturamento
     ''' </summary>
     Private Sub Documento_Baixa_Adiantamento()
 
+        Dim ObjetoQuery As ADODB.Recordset = Nothing
+        Dim OBJETOQUERY1 As ADODB.Recordset = Nothing
+        Dim Em_Transacao As Boolean = False
+
         Try
 
             ' Amounts are held in String variables, so the arithmetic and comparisons below rely
@@ -41,9 +45,9 @@ Partial Public Class frm_Notas_Faturamento
 
             frm_Principal.st_Status.Text = "Aguarde... Verificando se o Cliente Atual tem Adiantamentos."
             Application.DoEvents()
-            Dim ObjetoQuery As New ADODB.Recordset
+            ObjetoQuery = New ADODB.Recordset
             'Carregar o valor do adiantamento (Saidas) caso exista.
-            Dim OBJETOQUERY1 As New ADODB.Recordset
+            OBJETOQUERY1 = New ADODB.Recordset
             Dim X_SQL As String = ""
             With ObjetoQuery
                 .ActiveConnection = ConexaoBd.CnBanco
@@ -70,10 +74,13 @@ Partial Public Class frm_Notas_Faturamento
 
                 Call Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, ObjetoQuery, X_SQL)
                 X_SQL = String.Empty
-                ' Only the current row is read, so when the grouping returns several accounts,
-                ' only one account's sum is taken.
+                ' Every row is read, so when the grouping returns several accounts,
+                ' the sums of all accounts are added.
                 If .RecordCount > 0 Then
-                    Valor_Saida = .Fields("VL_SAIDA").Value
+                    Do While .EOF = False
+                        Valor_Saida = CDbl(Valor_Saida) + CDbl(.Fields("VL_SAIDA").Value)
+                        .MoveNext()
+                    Loop
                 End If
                 If .State = 1 Then .Close()
                 'Carregar o valor do adiantamento (Entradas) caso exista.
@@ -100,7 +107,11 @@ Partial Public Class frm_Notas_Faturamento
                 Call Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, ObjetoQuery, X_SQL)
                 X_SQL = String.Empty
                 If .RecordCount > 0 Then
-                    Valor_Entrada = .Fields("VL_ENTRADA").Value
+                    Do While .EOF = False
+                        Valor_Entrada = CDbl(Valor_Entrada) + CDbl(.Fields("VL_ENTRADA").Value)
+                        .MoveNext()
+                    Loop
+                    .MoveFirst()
                 End If
 
                 'Calculo do Saldo de Adiantamento.
@@ -197,6 +208,8 @@ Partial Public Class frm_Notas_Faturamento
                                 ' instalments of 600 settles 600, then 400, and the next pass
                                 ' stops because the remainder is 0. A balance equal to the
                                 ' instalment takes the Else branch, which applies the same amount.
+                                ConexaoBd.CnBanco.BeginTrans()
+                                Em_Transacao = True
                                 Do While .EOF = False
 
                                     If Vl_Baixa_Adto > 0 Then
@@ -291,6 +304,8 @@ Partial Public Class frm_Notas_Faturamento
                                     End If
                                     OBJETOQUERY1.MoveNext()
                                 Loop
+                                ConexaoBd.CnBanco.CommitTrans()
+                                Em_Transacao = False
                             End With
 
                             ' Closes the instalments recordset only after the loop, because the
@@ -308,7 +323,11 @@ Partial Public Class frm_Notas_Faturamento
             ObjetoQuery = Nothing
 
         Catch ex As Exception
+            If Em_Transacao Then Transacao_Cancelar(Me)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            If OBJETOQUERY1 IsNot Nothing AndAlso OBJETOQUERY1.State = 1 Then OBJETOQUERY1.Close()
+            If ObjetoQuery IsNot Nothing AndAlso ObjetoQuery.State = 1 Then ObjetoQuery.Close()
         End Try
 
 
