@@ -302,8 +302,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
         Dim Sql As String = String.Format("SELECT * FROM TBL_NOTAS_FATURAMENTO_SERVICOS WHERE CD_LANCAMENTO = {0}", codigoLancamento)
         TbNotaFaturamentoItens.Open(Sql, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockPessimistic)
 
-        ' With no service items, the loading indicator is ended here, because the normal path past
-        ' the loop never calls Loading_Fim.
+        ' With no service items, the loading indicator is ended here before leaving early.
         If TbNotaFaturamentoItens.RecordCount = 0 Then
             Loading_Fim(False)
             Exit Sub
@@ -319,6 +318,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
                 If CBool(Funcoes.Busca_Campo_Tabela("", "", "X_RETEM_ISS", "TBL_MATERIAIS", String.Format("CD_MATERIAL = {0}", TbNotaFaturamentoItens.Fields("CD_SERVICO").Value), "", "")) AndAlso CBool(Funcoes.Busca_Campo_Tabela("", "", "X_RETEM_ISS", "TBL_ENTIDADES", String.Format("CD_ENTIDADE = {0}", CLng(Me.txt_Cliente.Text)), "", "")) Then
                     ' Calcula Valores
                     iss = CDec(TbNotaFaturamentoItens.Fields("AL_ISS").Value)
+                    vl_Nota += (iss / 100) * CDec(TbNotaFaturamentoItens.Fields("VL_BASE_ISS").Value)
                     servico += TbNotaFaturamentoItens.Fields("VL_BASE_ISS").Value
                     issTotalRetido += TbNotaFaturamentoItens.Fields("VL_ISS_RETIDO").Value
                     vl_Iss_Calculado += TbNotaFaturamentoItens.Fields("VL_ISS").Value
@@ -335,7 +335,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
         TbNotaFaturamentoItens.Close()
 
         ' Verifica Valor Calculado
-        vl_Nota = Math.Round((iss / 100) * servico, 2)
+        vl_Nota = Math.Round(vl_Nota, 2)
 
         If issTotalRetido <> issTotalRetido OrElse issTotalRetido <> vl_Iss_Calculado OrElse vl_Iss_Calculado <> issTotalRetido AndAlso issTotalRetido > 0 Then
             Dim retencao = vl_Nota - issTotalRetido
@@ -351,6 +351,8 @@ Partial Public Class frm_Notas_Faturamento_NFSe
             ' must run after the item update.
             CnBanco.Execute(String.Format("    EXEC SP_TOTAL_NOTAS_FATURAMENTO {0}", codigoLancamento))
         End If
+
+        Loading_Fim(False)
 
     End Sub
 
