@@ -115,11 +115,16 @@ Public Class frm_Notas_Faturamento_Ajuste
     End Sub
 
     Private Sub txt_Valor_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Valor.KeyDown
-        ' Enter runs Atualiza_Valores whatever frm_Nome holds; only btn_Executar chooses between
-        ' the products and services routines.
+        ' Enter chooses between the products and services routines by frm_Nome, as btn_Executar
+        ' does.
         If e.KeyCode = Keys.Enter Then
             Formata_Campos()
-            Atualiza_Valores()
+            Select Case frm_Nome
+                Case Is = "frm_Notas_Faturamento_NFSe"
+                    Atualiza_Valores_Servicos()
+                Case Else
+                    Atualiza_Valores()
+            End Select
         End If
     End Sub
 
