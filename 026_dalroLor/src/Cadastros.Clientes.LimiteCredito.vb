@@ -384,7 +384,7 @@ Public Class frm_Clientes_Limite_Credito
 		Catch ex As Exception
 			' Drops the pending AddNew or edit so a failed save leaves no half-filled row in the
 			' recordset.
-			TbLimite.CancelUpdate()
+			If TbLimite.State = 1 AndAlso Not TbLimite.BOF AndAlso Not TbLimite.EOF Then TbLimite.CancelUpdate()
 			Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Name, Nothing)
 		End Try
 	End Sub

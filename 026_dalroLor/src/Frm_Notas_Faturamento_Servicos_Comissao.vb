@@ -360,7 +360,7 @@ Public Class frm_Notas_Faturamento_Servicos_Comissao
 
             st_Status.Text = "Pronto."
         Catch ex As Exception
-            TbComissaoServicos.CancelUpdate()
+            If TbComissaoServicos.State = 1 AndAlso Not TbComissaoServicos.BOF AndAlso Not TbComissaoServicos.EOF Then TbComissaoServicos.CancelUpdate()
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
 

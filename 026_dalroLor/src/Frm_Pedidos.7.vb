@@ -575,7 +575,7 @@ Partial Public Class frm_Pedidos
 
         Catch Erro As Exception
             ' Cancela Atualização ADODB
-            TbPedidos.CancelUpdate()
+            If TbPedidos.State = 1 AndAlso Not TbPedidos.BOF AndAlso Not TbPedidos.EOF Then TbPedidos.CancelUpdate()
 
             ' An error raised after TbPedidos.Update leaves the order stored. CancelUpdate only
             ' discards edits still pending; the later steps are skipped.

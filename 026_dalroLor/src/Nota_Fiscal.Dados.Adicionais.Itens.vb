@@ -586,7 +586,7 @@ Public Class frm_NotaFiscal_Entrada_Itens_Dados_Adicionais
 
             ' If any step above throws, the field values already assigned to the current ADO
             ' record are discarded, so the next Gravar starts from the stored row.
-            Tb_DadosAdicionais.CancelUpdate()
+            If Tb_DadosAdicionais.State = 1 AndAlso Not Tb_DadosAdicionais.BOF AndAlso Not Tb_DadosAdicionais.EOF Then Tb_DadosAdicionais.CancelUpdate()
 
             Call Trata_Erros(Exc.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
 

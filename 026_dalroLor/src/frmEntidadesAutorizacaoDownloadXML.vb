@@ -179,7 +179,7 @@ Public Class frmEntidadesAutorizacaoDownloadXML
             st_Status.Text = "Pronto."
 
         Catch ex As Exception
-            TbEntidadesAutorizadas.CancelUpdate()
+            If TbEntidadesAutorizadas.State = 1 AndAlso Not TbEntidadesAutorizadas.BOF AndAlso Not TbEntidadesAutorizadas.EOF Then TbEntidadesAutorizadas.CancelUpdate()
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -137,7 +137,7 @@ Partial Public Class frmProjecaoCustosReceitas
             st_Status.Text = "Pronto."
         Catch ex As Exception
             ' Discards the pending AddNew or field changes so the recordset is not left mid-edit.
-            TbDesdobramento.CancelUpdate()
+            If TbDesdobramento.State = 1 AndAlso Not TbDesdobramento.BOF AndAlso Not TbDesdobramento.EOF Then TbDesdobramento.CancelUpdate()
             Call Trata_Erros(String.Format("{0} {1} Natureza do Evento: {2}", ex.Message, vbCrLf, System.Reflection.MethodInfo.GetCurrentMethod.Name), Me.Name, Nothing)
         End Try
     End Sub

@@ -471,7 +471,7 @@ Public Class frm_Agenda_Compromissos_Itens
         Catch ex As Exception
             ' Discards a pending AddNew or field edits so the recordset is not left in edit mode
             ' after a failed save.
-            TbAgenda.CancelUpdate()
+            If TbAgenda.State = 1 AndAlso Not TbAgenda.BOF AndAlso Not TbAgenda.EOF Then TbAgenda.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & _
                                   "Natureza do Evento: " & CStr(System.Reflection.MethodInfo.GetCurrentMethod.Name), Me.Name, Nothing)
         End Try

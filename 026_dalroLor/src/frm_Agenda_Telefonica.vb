@@ -311,7 +311,7 @@ Public Class frm_Agenda_Telefonica
 
             Call Carrega_Grid("(CD_CONTATO > 0)")
         Catch ex As Exception
-            TbAgenda.CancelUpdate()
+            If TbAgenda.State = 1 AndAlso Not TbAgenda.BOF AndAlso Not TbAgenda.EOF Then TbAgenda.CancelUpdate()
 
             Call Procedures.Trata_Erros(ex.Message & vbNewLine & _
                                         "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, _

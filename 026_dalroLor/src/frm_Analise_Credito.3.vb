@@ -84,7 +84,7 @@ Partial Public Class frm_Analise_Credito
         Catch Ex As Exception
             ' This drops the pending AddNew or field edits so the recordset does not stay in edit
             ' mode after a failure.
-            TbAnalise_Credito.CancelUpdate()
+            If TbAnalise_Credito.State = 1 AndAlso Not TbAnalise_Credito.BOF AndAlso Not TbAnalise_Credito.EOF Then TbAnalise_Credito.CancelUpdate()
             Procedures.Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

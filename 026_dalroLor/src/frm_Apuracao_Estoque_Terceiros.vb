@@ -335,7 +335,7 @@ Partial Public Class frm_Apuracao_Estoque_Terceiros
         Catch Ex As Exception
             ' Drops a pending AddNew or field edits, so a failed save does not leave them in the
             ' shared recordset for the next Gravar.
-            TbApuracao_Estoque.CancelUpdate()
+            If TbApuracao_Estoque.State = 1 AndAlso Not TbApuracao_Estoque.BOF AndAlso Not TbApuracao_Estoque.EOF Then TbApuracao_Estoque.CancelUpdate()
             Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

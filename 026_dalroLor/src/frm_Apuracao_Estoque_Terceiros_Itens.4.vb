@@ -338,7 +338,7 @@ Partial Public Class frm_Apuracao_Estoque_Terceiros_Itens
         Catch exc As Exception
             ' Discards pending field changes so the recordset is not left in edit mode after a
             ' failed save.
-            TbApuracaoEstoqueItens.CancelUpdate()
+            If TbApuracaoEstoqueItens.State = 1 AndAlso Not TbApuracaoEstoqueItens.BOF AndAlso Not TbApuracaoEstoqueItens.EOF Then TbApuracaoEstoqueItens.CancelUpdate()
             Call Trata_Erros(exc.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
 

@@ -386,7 +386,7 @@ Mensagem:
         Catch ex As Exception
             ' Discards the pending AddNew or field changes so the recordset is not left mid-edit
             ' for the next attempt.
-            TbOrigem.CancelUpdate()
+            If TbOrigem.State = 1 AndAlso Not TbOrigem.BOF AndAlso Not TbOrigem.EOF Then TbOrigem.CancelUpdate()
 
             'Trata Erros de Rotina.
             Call Trata_Erros(ex.Message + vbCrLf + "Natureza do Evento: " + System.Reflection.MethodInfo.GetCurrentMethod.Name,

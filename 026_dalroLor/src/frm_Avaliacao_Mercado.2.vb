@@ -314,7 +314,7 @@ Partial Public Class frm_Avaliacao_Mercado
         Catch ex As Exception
             ' This discards a pending AddNew or edit so the recordset is not left in edit mode
             ' after a failure.
-            TbAvaliacao.CancelUpdate()
+            If TbAvaliacao.State = 1 AndAlso Not TbAvaliacao.BOF AndAlso Not TbAvaliacao.EOF Then TbAvaliacao.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -282,7 +282,7 @@ Partial Public Class frm_CME_Contabilizacao
         Catch ex As Exception
             ' This drops the pending AddNew or field edits. Otherwise the shared recordset would
             ' stay in edit mode and carry half-set values into the next save.
-            TbFilial.CancelUpdate()
+            If TbFilial.State = 1 AndAlso Not TbFilial.BOF AndAlso Not TbFilial.EOF Then TbFilial.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

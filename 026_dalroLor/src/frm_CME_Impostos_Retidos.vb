@@ -471,7 +471,7 @@ Public Class frm_CME_Impostos_Retidos
         Catch ex As Exception
             ' This discards pending field edits so the recordset is not left mid-update when any
             ' step above fails.
-            Tb_DadosAdicionais.CancelUpdate()
+            If Tb_DadosAdicionais.State = 1 AndAlso Not Tb_DadosAdicionais.BOF AndAlso Not Tb_DadosAdicionais.EOF Then Tb_DadosAdicionais.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & _
                    "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try

@@ -317,7 +317,7 @@ Private Sub Gravar(ByVal Comando As Byte)
     Catch ex As Exception
         ' CancelUpdate discards a pending AddNew or field edits so the shared recordset is not
         ' left mid-edit.
-        TbCarteira.CancelUpdate()
+        If TbCarteira.State = 1 AndAlso Not TbCarteira.BOF AndAlso Not TbCarteira.EOF Then TbCarteira.CancelUpdate()
         Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
     End Try
 End Sub

@@ -355,7 +355,7 @@ Public Class frm_Carteira_Forma_Pagamento_Vinculada
         Catch Ex As Exception
             ' CancelUpdate discards a pending AddNew or edit so the recordset is not left in edit
             ' mode after a failed save.
-            TbEntidades_Dependentes.CancelUpdate()
+            If TbEntidades_Dependentes.State = 1 AndAlso Not TbEntidades_Dependentes.BOF AndAlso Not TbEntidades_Dependentes.EOF Then TbEntidades_Dependentes.CancelUpdate()
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Name)
 
         End Try

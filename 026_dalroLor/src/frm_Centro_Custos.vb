@@ -561,7 +561,7 @@ Public Class frm_Centro_Custos
 
             ' Discards a pending AddNew or field edit so the recordset is not left in edit mode
             ' for the next save.
-            TbCentroCusto.CancelUpdate()
+            If TbCentroCusto.State = 1 AndAlso Not TbCentroCusto.BOF AndAlso Not TbCentroCusto.EOF Then TbCentroCusto.CancelUpdate()
 
             Call Trata_Erros(ex.Message & vbNewLine &
                               "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name)

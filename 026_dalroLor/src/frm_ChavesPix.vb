@@ -469,7 +469,7 @@ Public Class frm_ChavesPix
 
         Catch ex As Exception
             ' Drops the pending AddNew or field changes so the recordset is not left mid-edit.
-            TbChaves.CancelUpdate()
+            If TbChaves.State = 1 AndAlso Not TbChaves.BOF AndAlso Not TbChaves.EOF Then TbChaves.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
 

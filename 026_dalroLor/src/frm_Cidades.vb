@@ -288,7 +288,7 @@ Public Class frm_Cidades
          frm_Principal.st_Status.Text = "Pronto."
 
       Catch ex As Exception
-         TbCidades.CancelUpdate()
+         If TbCidades.State = 1 AndAlso Not TbCidades.BOF AndAlso Not TbCidades.EOF Then TbCidades.CancelUpdate()
          Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
       End Try
    End Sub

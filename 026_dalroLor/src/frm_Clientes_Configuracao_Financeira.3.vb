@@ -339,7 +339,7 @@ Partial Public Class frm_Clientes_Configuracao_Financeira
 
             ' Discards the field values already assigned so the recordset is not left holding a
             ' half-written edit.
-            TbClientes.CancelUpdate()
+            If TbClientes.State = 1 AndAlso Not TbClientes.BOF AndAlso Not TbClientes.EOF Then TbClientes.CancelUpdate()
 
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
 

@@ -419,7 +419,7 @@ Partial Public Class frm_Clientes_Simplificado
 
             ' Any pending field changes in the recordset are discarded so it is not left in the
             ' middle of an edit.
-            TbClientes.CancelUpdate()
+            If TbClientes.State = 1 AndAlso Not TbClientes.BOF AndAlso Not TbClientes.EOF Then TbClientes.CancelUpdate()
 
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         Finally

@@ -408,7 +408,7 @@ Public Class frm_Clientes_Vendedores
         Catch erro As Exception
             ' Discards a pending AddNew or field changes, so a failed save leaves nothing
             ' half-written in the recordset.
-            TbClientes_VendedoresItens.CancelUpdate()
+            If TbClientes_VendedoresItens.State = 1 AndAlso Not TbClientes_VendedoresItens.BOF AndAlso Not TbClientes_VendedoresItens.EOF Then TbClientes_VendedoresItens.CancelUpdate()
             Trata_Erros(erro.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
 

@@ -347,7 +347,7 @@ Partial Public Class frm_Compras_Configuracoes
 
         Catch ex As Exception
             ' CANCELA GRAVAÇÃO CAMPO INDEX 
-            TbConfiguracao_Compra.CancelUpdate()
+            If TbConfiguracao_Compra.State = 1 AndAlso Not TbConfiguracao_Compra.BOF AndAlso Not TbConfiguracao_Compra.EOF Then TbConfiguracao_Compra.CancelUpdate()
             ' TRATA ERROS
             Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             ' The error is reported and the method returns normally. The caller cannot tell the

@@ -157,7 +157,7 @@ Partial Public Class frm_Compras_Cotacao
         Catch Ex As Exception
             ' Discards the pending AddNew or edit, so the recordset is not left in edit mode for
             ' the next save.
-            TbCotacao.CancelUpdate()
+            If TbCotacao.State = 1 AndAlso Not TbCotacao.BOF AndAlso Not TbCotacao.EOF Then TbCotacao.CancelUpdate()
             Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -198,7 +198,7 @@ Partial Public Class frm_Compras_Cotacao_Itens
 
         Catch Ex As Exception
             ' Discards field changes not yet sent by Update.
-            TbCotacaoItens.CancelUpdate()
+            If TbCotacaoItens.State = 1 AndAlso Not TbCotacaoItens.BOF AndAlso Not TbCotacaoItens.EOF Then TbCotacaoItens.CancelUpdate()
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -381,7 +381,7 @@ Partial Public Class frm_Compras_Ordem_Compra
         Catch ex As Exception
             ' Discards pending field edits so a failed save does not carry them into the next
             ' attempt on the same recordset.
-            TbOrdemCompra.CancelUpdate()
+            If TbOrdemCompra.State = 1 AndAlso Not TbOrdemCompra.BOF AndAlso Not TbOrdemCompra.EOF Then TbOrdemCompra.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -495,7 +495,7 @@ Public Class frm_Compras_Ordem_Compra_Dados_Internacionais
         Catch Exc As Exception
             ' Discards the pending edit, so a later save on the same recordset does not carry
             ' half-assigned fields.
-            TbPreCalculo.CancelUpdate()
+            If TbPreCalculo.State = 1 AndAlso Not TbPreCalculo.BOF AndAlso Not TbPreCalculo.EOF Then TbPreCalculo.CancelUpdate()
             Call Trata_Erros(Exc.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name)
         End Try
     End Sub

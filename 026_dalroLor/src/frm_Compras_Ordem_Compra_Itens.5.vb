@@ -318,7 +318,7 @@ Partial Public Class frm_Compras_Ordem_Compra_Itens
         Catch ex As Exception
             ' Discards field changes not yet written to the recordset, so the next save starts
             ' from the stored values.
-            TbOrdemCompraItens.CancelUpdate()
+            If TbOrdemCompraItens.State = 1 AndAlso Not TbOrdemCompraItens.BOF AndAlso Not TbOrdemCompraItens.EOF Then TbOrdemCompraItens.CancelUpdate()
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -132,7 +132,7 @@ Partial Public Class frm_Compras_Solicitacao
 
         Catch Exc As Exception
             ' Discards the pending AddNew or edit so the recordset is not left in edit mode.
-            TbSolicitacao.CancelUpdate()
+            If TbSolicitacao.State = 1 AndAlso Not TbSolicitacao.BOF AndAlso Not TbSolicitacao.EOF Then TbSolicitacao.CancelUpdate()
             Trata_Erros(Exc.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -251,7 +251,7 @@ Partial Public Class frm_Compras_Solicitacao_Itens
 
         Catch ex As Exception
             ' Discards the pending AddNew or field changes so the recordset is not left mid-edit.
-            TbSolicitacaoItens.CancelUpdate()
+            If TbSolicitacaoItens.State = 1 AndAlso Not TbSolicitacaoItens.BOF AndAlso Not TbSolicitacaoItens.EOF Then TbSolicitacaoItens.CancelUpdate()
             Trata_Erros(ex.Message & ControlChars.NewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -368,7 +368,7 @@ Partial Public Class frm_Compras_Solicitacao_Transferencias
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
             ' Discards the pending AddNew or field changes so the recordset is not left mid-edit.
-            TbSolicitacao.CancelUpdate()
+            If TbSolicitacao.State = 1 AndAlso Not TbSolicitacao.BOF AndAlso Not TbSolicitacao.EOF Then TbSolicitacao.CancelUpdate()
             Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " + System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

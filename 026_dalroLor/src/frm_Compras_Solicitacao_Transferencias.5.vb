@@ -451,7 +451,7 @@ Partial Public Class frm_Compras_Solicitacao_Transferencias
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
             ' Pending field changes are discarded so the recordset is not left in edit mode.
-            TbSolicitacaoItens.CancelUpdate()
+            If TbSolicitacaoItens.State = 1 AndAlso Not TbSolicitacaoItens.BOF AndAlso Not TbSolicitacaoItens.EOF Then TbSolicitacaoItens.CancelUpdate()
 
             Procedures.Trata_Erros(ex.Message & vbNewLine &
                                    "Natureza do Evento: " &

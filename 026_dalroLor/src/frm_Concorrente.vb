@@ -355,7 +355,7 @@ Public Class frm_Concorrente
 
         Catch ex As Exception
             ' Discards a pending AddNew or edit so the next save does not carry a half-filled row.
-            TbConcorrentes.CancelUpdate()
+            If TbConcorrentes.State = 1 AndAlso Not TbConcorrentes.BOF AndAlso Not TbConcorrentes.EOF Then TbConcorrentes.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

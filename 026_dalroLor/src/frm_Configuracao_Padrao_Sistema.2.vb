@@ -419,7 +419,7 @@ Partial Public Class frm_Configuracao_Padrao_Sistema
         Catch ex As Exception
             ' Discards pending field changes so the recordset is not left in add or edit mode for
             ' the next save.
-            TbConfiguracao.CancelUpdate()
+            If TbConfiguracao.State = 1 AndAlso Not TbConfiguracao.BOF AndAlso Not TbConfiguracao.EOF Then TbConfiguracao.CancelUpdate()
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

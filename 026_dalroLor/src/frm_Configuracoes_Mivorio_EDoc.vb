@@ -253,7 +253,7 @@ Public Class frm_Configuracoes_Mivorio_EDoc
         Catch ex As Exception
             ' Discards the pending field values so the recordset does not stay in edit mode after
             ' a failed save.
-            TbConfiguracao_Mivorio.CancelUpdate()
+            If TbConfiguracao_Mivorio.State = 1 AndAlso Not TbConfiguracao_Mivorio.BOF AndAlso Not TbConfiguracao_Mivorio.EOF Then TbConfiguracao_Mivorio.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name)
         End Try
 

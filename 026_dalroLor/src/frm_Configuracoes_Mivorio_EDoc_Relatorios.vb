@@ -560,7 +560,7 @@ Public Class frm_Configuracoes_Mivorio_EDoc_Relatorios
         Catch ex As Exception
             ' This discards the pending AddNew or field changes, so the shared recordset is not
             ' left mid-edit for the next save or Localizar.
-            TbConfiguracao_Mivorio.CancelUpdate()
+            If TbConfiguracao_Mivorio.State = 1 AndAlso Not TbConfiguracao_Mivorio.BOF AndAlso Not TbConfiguracao_Mivorio.EOF Then TbConfiguracao_Mivorio.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
     End Sub

@@ -571,7 +571,7 @@ Public Class frm_Configuracoes_Periodo_Contabil
 
             ' Discards the pending AddNew or field changes so the next attempt does not carry
             ' them.
-            TbImpostos.CancelUpdate()
+            If TbImpostos.State = 1 AndAlso Not TbImpostos.BOF AndAlso Not TbImpostos.EOF Then TbImpostos.CancelUpdate()
 
             Call Trata_Erros(EX.Message & vbNewLine &
                              "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)

@@ -416,7 +416,7 @@ Public Class frm_Contabil_Historicos
         Catch exerro As System.Exception
             ' Drops a pending AddNew or field edits so the shared recordset is not left in edit
             ' mode for the next save.
-            TbHistoricos.CancelUpdate()
+            If TbHistoricos.State = 1 AndAlso Not TbHistoricos.BOF AndAlso Not TbHistoricos.EOF Then TbHistoricos.CancelUpdate()
             Trata_Erros(exerro.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name)
         End Try
     End Sub

@@ -333,7 +333,7 @@ Public Class frm_Contabil_Imposto_Variacao
             Localizar()
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
-            TbImpostoRetido.CancelUpdate()
+            If TbImpostoRetido.State = 1 AndAlso Not TbImpostoRetido.BOF AndAlso Not TbImpostoRetido.EOF Then TbImpostoRetido.CancelUpdate()
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

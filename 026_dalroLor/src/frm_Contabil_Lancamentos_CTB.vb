@@ -502,7 +502,7 @@ Public Class frm_Contabil_Lancamentos_CTB
         Catch ex As Exception
             ' This drops a pending AddNew or edit so the shared recordset is not left in edit mode
             ' for the next save.
-            TbContabil_Lancamentos_CTB.CancelUpdate()
+            If TbContabil_Lancamentos_CTB.State = 1 AndAlso Not TbContabil_Lancamentos_CTB.BOF AndAlso Not TbContabil_Lancamentos_CTB.EOF Then TbContabil_Lancamentos_CTB.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -291,7 +291,7 @@ Public Class frm_Contabil_Modelo_Rateio
         Catch ex As Exception
             ' Drops the pending AddNew or edit so the recordset is not left in edit mode after a
             ' failed save.
-            TbMarca.CancelUpdate()
+            If TbMarca.State = 1 AndAlso Not TbMarca.BOF AndAlso Not TbMarca.EOF Then TbMarca.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
 
         End Try

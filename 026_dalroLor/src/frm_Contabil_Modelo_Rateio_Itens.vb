@@ -426,7 +426,7 @@ O:
             st_Status.Text = "Pronto."
 
         Catch EX As Exception
-            TbServicos_Autorizados.CancelUpdate()
+            If TbServicos_Autorizados.State = 1 AndAlso Not TbServicos_Autorizados.BOF AndAlso Not TbServicos_Autorizados.EOF Then TbServicos_Autorizados.CancelUpdate()
             Call Trata_Erros(EX.Message() & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

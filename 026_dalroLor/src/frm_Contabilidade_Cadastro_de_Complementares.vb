@@ -344,7 +344,7 @@ Public Class frm_Contabilidade_Cadastro_de_Complementares
             frm_Principal.st_Status.Text = "Pronto."
         Catch Ex As Exception
             ' Discards the pending AddNew or edit so a later Gravar does not carry it forward.
-            TbOperacaoFiscal.CancelUpdate()
+            If TbOperacaoFiscal.State = 1 AndAlso Not TbOperacaoFiscal.BOF AndAlso Not TbOperacaoFiscal.EOF Then TbOperacaoFiscal.CancelUpdate()
             Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

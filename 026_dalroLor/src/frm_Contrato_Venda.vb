@@ -386,7 +386,7 @@ Public Class frm_Contrato_Venda
     Catch ex As Exception
       ' Discards the pending AddNew or edit so a later Update on the same recordset does not carry
       ' a half-filled row.
-      TbContrato.CancelUpdate()
+      If TbContrato.State = 1 AndAlso Not TbContrato.BOF AndAlso Not TbContrato.EOF Then TbContrato.CancelUpdate()
 
       Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
     End Try

@@ -411,7 +411,7 @@ Public Class frm_Contrato_Venda_Padrao
         Catch ex As Exception
             ' Discards the pending AddNew or field changes, so a later save does not carry over a
             ' half-written row.
-            TbContrato.CancelUpdate()
+            If TbContrato.State = 1 AndAlso Not TbContrato.BOF AndAlso Not TbContrato.EOF Then TbContrato.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

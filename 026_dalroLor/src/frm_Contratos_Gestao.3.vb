@@ -231,7 +231,7 @@ Partial Public Class frm_Contratos_Gestao
 
         Catch Ex As Exception
             ' Discards the pending edits so the recordset is not left mid-update.
-            TbContratos_Gestao.CancelUpdate()
+            If TbContratos_Gestao.State = 1 AndAlso Not TbContratos_Gestao.BOF AndAlso Not TbContratos_Gestao.EOF Then TbContratos_Gestao.CancelUpdate()
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

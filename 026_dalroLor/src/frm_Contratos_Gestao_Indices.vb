@@ -331,7 +331,7 @@ Sair:
         Catch Ex As Exception
             ' Drops any pending AddNew or field changes so the recordset is not left in the middle
             ' of an edit for the next save.
-            TbContratos_Gestao_Indices.CancelUpdate()
+            If TbContratos_Gestao_Indices.State = 1 AndAlso Not TbContratos_Gestao_Indices.BOF AndAlso Not TbContratos_Gestao_Indices.EOF Then TbContratos_Gestao_Indices.CancelUpdate()
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

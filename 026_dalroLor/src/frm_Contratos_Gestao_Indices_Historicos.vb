@@ -420,7 +420,7 @@ Public Class frm_Contratos_Gestao_Indices_Historicos
         Catch ex As Exception
             ' Discards a pending AddNew or field change so the recordset is not left mid-edit
             ' after a failure.
-            TbContratos_Gestao_Indices_Historicos.CancelUpdate()
+            If TbContratos_Gestao_Indices_Historicos.State = 1 AndAlso Not TbContratos_Gestao_Indices_Historicos.BOF AndAlso Not TbContratos_Gestao_Indices_Historicos.EOF Then TbContratos_Gestao_Indices_Historicos.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodInfo.GetCurrentMethod.Name, Me.Name)
         End Try
     End Sub

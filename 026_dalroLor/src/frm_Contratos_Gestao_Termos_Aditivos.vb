@@ -424,7 +424,7 @@ Public Class frm_Contratos_Gestao_Termos_Aditivos
         Catch Ex As Exception
             ' Discards a pending AddNew or field edits so the recordset is not left mid-update
             ' after a failure.
-            TbOrdem_ServicoItens.CancelUpdate()
+            If TbOrdem_ServicoItens.State = 1 AndAlso Not TbOrdem_ServicoItens.BOF AndAlso Not TbOrdem_ServicoItens.EOF Then TbOrdem_ServicoItens.CancelUpdate()
             Call Trata_Erros(Ex.Message & vbCrLf &
                              "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name.ToString, Name, Nothing)
         End Try

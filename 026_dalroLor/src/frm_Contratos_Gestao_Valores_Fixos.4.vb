@@ -296,7 +296,7 @@ Partial Public Class frm_Contratos_Gestao_Valores_Fixos
         Catch ex As Exception
             ' Discards pending field changes so the recordset is not left in edit mode after a
             ' failure.
-            TbContratos_Gestao_Valores_Variaveis.CancelUpdate()
+            If TbContratos_Gestao_Valores_Variaveis.State = 1 AndAlso Not TbContratos_Gestao_Valores_Variaveis.BOF AndAlso Not TbContratos_Gestao_Valores_Variaveis.EOF Then TbContratos_Gestao_Valores_Variaveis.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -315,7 +315,7 @@ Partial Public Class frm_Contratos_Gestao_Valores_Variaveis
 
             ' Discards pending field changes on the recordset so a failed save leaves no
             ' half-edited row.
-            TbContratos_Gestao_Valores_Variaveis.CancelUpdate()
+            If TbContratos_Gestao_Valores_Variaveis.State = 1 AndAlso Not TbContratos_Gestao_Valores_Variaveis.BOF AndAlso Not TbContratos_Gestao_Valores_Variaveis.EOF Then TbContratos_Gestao_Valores_Variaveis.CancelUpdate()
 
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
 

@@ -508,7 +508,7 @@ Public Class frm_ControleEntregaFechamentoCarga
 
             ' Only pending AddNew or edits are discarded. Rows already updated and UPDATE
             ' statements already executed in earlier iterations stay in the database.
-            TbCarga.CancelUpdate()
+            If TbCarga.State = 1 AndAlso Not TbCarga.BOF AndAlso Not TbCarga.EOF Then TbCarga.CancelUpdate()
             TbCargaItens.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
@@ -601,7 +601,7 @@ Public Class frm_ControleEntregaFechamentoCarga
         Catch ex As System.Exception
             ' Discards pending edits on TbEntrega. The statuses here are written with direct
             ' UPDATE statements, and those already executed stay applied.
-            TbEntrega.CancelUpdate()
+            If TbEntrega.State = 1 AndAlso Not TbEntrega.BOF AndAlso Not TbEntrega.EOF Then TbEntrega.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

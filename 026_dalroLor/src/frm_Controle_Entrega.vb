@@ -297,7 +297,7 @@ Public Class frm_Controle_Entrega
         Catch ex As Exception
             ' Pending field changes are discarded so a failed save does not leave them on the
             ' recordset for the next attempt.
-            TbControle_Entrega.CancelUpdate()
+            If TbControle_Entrega.State = 1 AndAlso Not TbControle_Entrega.BOF AndAlso Not TbControle_Entrega.EOF Then TbControle_Entrega.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
     End Sub

@@ -422,7 +422,7 @@ Public Class frm_Convenios
 
             ' This discards a pending AddNew or field edits, so the recordset is not left in edit
             ' mode for the next save.
-            TbConvenio.CancelUpdate()
+            If TbConvenio.State = 1 AndAlso Not TbConvenio.BOF AndAlso Not TbConvenio.EOF Then TbConvenio.CancelUpdate()
 
             Call Trata_Erros(ex.Message + Constants.vbNewLine + "Natureza do Evento: " + System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try

@@ -684,7 +684,7 @@ Public Class frm_Correcao_Apontamentos_Estoque
             frm_Principal.st_Status.Text = "Pronto."
 
         Catch Ex As Exception
-            TbCorrecao.CancelUpdate()
+            If TbCorrecao.State = 1 AndAlso Not TbCorrecao.BOF AndAlso Not TbCorrecao.EOF Then TbCorrecao.CancelUpdate()
             Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name)
         End Try
 

@@ -211,7 +211,7 @@ Partial Public Class frm_Correcao_Apontamentos_Producao
 
             ' If Update or any field assignment fails, this discards the pending row so the
             ' recordset does not stay in add or edit mode for the next save.
-            TbCorrecao.CancelUpdate()
+            If TbCorrecao.State = 1 AndAlso Not TbCorrecao.BOF AndAlso Not TbCorrecao.EOF Then TbCorrecao.CancelUpdate()
 
             Call Trata_Erros(Excp.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 

@@ -274,7 +274,7 @@ Public Class frm_Correcao_Apontamentos_Producao_Insumos
             If Variaveis.X_Novo_Registro_Item = True Then SendKeys.Send("{" & Busca_Descricao_Tecla(Variaveis.Cd_Novo) & "}")
             st_Status.Text = "Pronto."
         Catch Ex As Exception
-            TbCorrecaoProducao_Insumos.CancelUpdate()
+            If TbCorrecaoProducao_Insumos.State = 1 AndAlso Not TbCorrecaoProducao_Insumos.BOF AndAlso Not TbCorrecaoProducao_Insumos.EOF Then TbCorrecaoProducao_Insumos.CancelUpdate()
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -118,7 +118,7 @@ Partial Public Class frm_Custos_Orcados
         Catch ex As Exception
             ' Drops a pending AddNew or field edits so the recordset is not left mid-update after
             ' a failure.
-            TbCentroCusto.CancelUpdate()
+            If TbCentroCusto.State = 1 AndAlso Not TbCentroCusto.BOF AndAlso Not TbCentroCusto.EOF Then TbCentroCusto.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine &
                         "Natureza do Evento " & System.Reflection.MethodInfo.GetCurrentMethod().Name,
                          Me.Name, Nothing)

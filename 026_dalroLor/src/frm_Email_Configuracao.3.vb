@@ -237,7 +237,7 @@ Partial Public Class frm_Email_Configuracao
         Catch ex As Exception
             ' Discards the pending field changes so the recordset is not left halfway through an
             ' edit or insert after a failure.
-            TbEmail.CancelUpdate()
+            If TbEmail.State = 1 AndAlso Not TbEmail.BOF AndAlso Not TbEmail.EOF Then TbEmail.CancelUpdate()
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

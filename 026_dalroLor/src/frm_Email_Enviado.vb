@@ -236,7 +236,7 @@ Public Class frm_Email_Enviado
         Catch ex As System.Exception
             ' This discards a pending AddNew or edit so the recordset is not left in edit mode for
             ' the next save.
-            TbEmail_Enviado.CancelUpdate()
+            If TbEmail_Enviado.State = 1 AndAlso Not TbEmail_Enviado.BOF AndAlso Not TbEmail_Enviado.EOF Then TbEmail_Enviado.CancelUpdate()
             Trata_Erros(ex.Message + vbCrLf + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

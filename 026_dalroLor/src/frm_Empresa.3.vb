@@ -497,7 +497,7 @@ Partial Public Class frm_Empresa
 
             ' This discards any pending AddNew or field edits so the recordset is not left
             ' mid-update.
-            TbEmpresa.CancelUpdate()
+            If TbEmpresa.State = 1 AndAlso Not TbEmpresa.BOF AndAlso Not TbEmpresa.EOF Then TbEmpresa.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name)
         End Try
 

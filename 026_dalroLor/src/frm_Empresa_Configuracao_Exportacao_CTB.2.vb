@@ -305,7 +305,7 @@ Partial Public Class frm_Empresa_Configuracao_Exportacao_CTB
         Catch ex As Exception
             ' Discards the pending field changes so the open recordset is not left in the middle
             ' of an edit when the next save reuses it. The error is reported and not rethrown.
-            TbConfiguracaoExportacao.CancelUpdate()
+            If TbConfiguracaoExportacao.State = 1 AndAlso Not TbConfiguracaoExportacao.BOF AndAlso Not TbConfiguracaoExportacao.EOF Then TbConfiguracaoExportacao.CancelUpdate()
 
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try

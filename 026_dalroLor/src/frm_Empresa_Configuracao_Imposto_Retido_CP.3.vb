@@ -142,7 +142,7 @@ Partial Public Class frm_Empresa_Configuracao_Imposto_Retido_CP
         Catch ex As Exception
             ' Drops the pending edit so the recordset is not left half-updated after a failed
             ' save.
-            TbFluxograma.CancelUpdate()
+            If TbFluxograma.State = 1 AndAlso Not TbFluxograma.BOF AndAlso Not TbFluxograma.EOF Then TbFluxograma.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
 

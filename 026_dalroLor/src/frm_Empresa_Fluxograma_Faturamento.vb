@@ -449,7 +449,7 @@ Public Class frm_Empresa_Fluxograma_Faturamento
         Catch Ex As Exception
             ' Discards a pending AddNew or field changes, so the next save does not find the
             ' recordset still in edit mode.
-            TbFluxograma.CancelUpdate()
+            If TbFluxograma.State = 1 AndAlso Not TbFluxograma.BOF AndAlso Not TbFluxograma.EOF Then TbFluxograma.CancelUpdate()
             Trata_Erros(Ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -390,7 +390,7 @@ Pula_DaqUi:
         Catch ex As Exception
             ' Discards a pending AddNew or edit so the recordset is not left mid-update after a
             ' failure.
-            TbFluxograma.CancelUpdate()
+            If TbFluxograma.State = 1 AndAlso Not TbFluxograma.BOF AndAlso Not TbFluxograma.EOF Then TbFluxograma.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

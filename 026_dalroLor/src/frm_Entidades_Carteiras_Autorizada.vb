@@ -312,7 +312,7 @@ Public Class frm_Entidades_Carteiras_Autorizada
         Catch ex As Exception
             ' Discards the pending AddNew or edit so the recordset is not left mid-update after a
             ' failure.
-            TbEntidades_Dependentes.CancelUpdate()
+            If TbEntidades_Dependentes.State = 1 AndAlso Not TbEntidades_Dependentes.BOF AndAlso Not TbEntidades_Dependentes.EOF Then TbEntidades_Dependentes.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
         End Try
     End Sub

@@ -346,7 +346,7 @@ Public Class frm_Entidades_Centro_Custos
         Catch ex As Exception
             ' Discards any half-filled AddNew or edit so the open recordset is not left in a
             ' pending state after a failed save.
-            TbEntidades_Dependentes.CancelUpdate()
+            If TbEntidades_Dependentes.State = 1 AndAlso Not TbEntidades_Dependentes.BOF AndAlso Not TbEntidades_Dependentes.EOF Then TbEntidades_Dependentes.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name)
         End Try
     End Sub

@@ -247,7 +247,7 @@ Public Class frm_Entidades_Classificacao
         Catch ex As Exception
             ' Drops the pending AddNew or edit so the recordset is not left in edit mode for the
             ' next save.
-            TblTipos.CancelUpdate()
+            If TblTipos.State = 1 AndAlso Not TblTipos.BOF AndAlso Not TblTipos.EOF Then TblTipos.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -402,7 +402,7 @@ Public Class frm_Entidades_Condicoes_Especiais
             st_Status.Text = "Pronto."
 
         Catch ex As Exception
-            TbEntidades_Dependentes.CancelUpdate()
+            If TbEntidades_Dependentes.State = 1 AndAlso Not TbEntidades_Dependentes.BOF AndAlso Not TbEntidades_Dependentes.EOF Then TbEntidades_Dependentes.CancelUpdate()
             Call Trata_Erros((ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name), Me.Name, Nothing)
         End Try
 

@@ -478,7 +478,7 @@ Public Class frm_Entidades_Configuracao_Impostos
         Catch Ex As Exception
             ' Drops a pending AddNew or edit so the recordset is not left mid-change for the next
             ' attempt.
-            TbValorPautaItens.CancelUpdate()
+            If TbValorPautaItens.State = 1 AndAlso Not TbValorPautaItens.BOF AndAlso Not TbValorPautaItens.EOF Then TbValorPautaItens.CancelUpdate()
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
 

@@ -472,7 +472,7 @@ Public Class frm_Entidades_Conta_Contabil
 
             ' This discards a pending AddNew or edit so the recordset is not left in edit mode
             ' after a failed save.
-            TbEntidades_Conta_Contabil.CancelUpdate()
+            If TbEntidades_Conta_Contabil.State = 1 AndAlso Not TbEntidades_Conta_Contabil.BOF AndAlso Not TbEntidades_Conta_Contabil.EOF Then TbEntidades_Conta_Contabil.CancelUpdate()
 
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 

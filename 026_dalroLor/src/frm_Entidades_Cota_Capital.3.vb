@@ -142,7 +142,7 @@ Partial Public Class frm_Entidades_Cota_Capital
             st_Status.Text = "Gravação Concluída com Sucesso."
             st_Status.Text = "Pronto."
         Catch ex As Exception
-            TbCota_Capital.CancelUpdate()
+            If TbCota_Capital.State = 1 AndAlso Not TbCota_Capital.BOF AndAlso Not TbCota_Capital.EOF Then TbCota_Capital.CancelUpdate()
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

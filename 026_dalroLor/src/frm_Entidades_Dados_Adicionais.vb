@@ -517,7 +517,7 @@ Public Class frm_Entidades_Dados_Adicionais
         Catch Ex As Exception
             ' Drops the pending AddNew or edits, so a failed save does not leave a half-filled row
             ' for the next Update to send.
-            Tb_DadosAdicionais.CancelUpdate()
+            If Tb_DadosAdicionais.State = 1 AndAlso Not Tb_DadosAdicionais.BOF AndAlso Not Tb_DadosAdicionais.EOF Then Tb_DadosAdicionais.CancelUpdate()
 
             Call Trata_Erros(Ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try

@@ -111,7 +111,7 @@ Partial Public Class frm_Entidades_Dados_Padroes
         Catch ex As Exception
             ' Discards a pending AddNew or field edits so the recordset is not left in edit mode
             ' after a failure.
-            TbEntidades_Dependentes.CancelUpdate()
+            If TbEntidades_Dependentes.State = 1 AndAlso Not TbEntidades_Dependentes.BOF AndAlso Not TbEntidades_Dependentes.EOF Then TbEntidades_Dependentes.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -371,7 +371,7 @@ Public Class frm_Entidades_Endereco_Entrega
         Catch ex As System.Exception
             ' Drops the pending field values so the shared recordset is not left in the middle of
             ' an edit when the next save runs.
-            TbEntidade_Endereco_Entrega.CancelUpdate()
+            If TbEntidade_Endereco_Entrega.State = 1 AndAlso Not TbEntidade_Endereco_Entrega.BOF AndAlso Not TbEntidade_Endereco_Entrega.EOF Then TbEntidade_Endereco_Entrega.CancelUpdate()
 
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
@@ -529,7 +529,7 @@ Public Class frm_Entidades_Endereco_Entrega
                 RS = Nothing
 
             Catch ex As System.Exception
-                RS.CancelUpdate()
+                If RS.State = 1 AndAlso Not RS.BOF AndAlso Not RS.EOF Then RS.CancelUpdate()
                 Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
             End Try
         End If

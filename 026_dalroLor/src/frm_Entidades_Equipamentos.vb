@@ -409,7 +409,7 @@ Public Class frm_Entidades_Equipamentos
         Catch ex As Exception
             ' Drops a pending AddNew or field edits so the recordset is not left in edit mode
             ' after a failed save.
-            TbEntidades_Equipamentos.CancelUpdate()
+            If TbEntidades_Equipamentos.State = 1 AndAlso Not TbEntidades_Equipamentos.BOF AndAlso Not TbEntidades_Equipamentos.EOF Then TbEntidades_Equipamentos.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
 

@@ -390,7 +390,7 @@ Sair:       st_Status.Text = "Pronto."
         Catch Ex As Exception
             ' The pending AddNew or edit is discarded so that the recordset is not left
             ' mid-update.
-            TbEntidades_Dependentes.CancelUpdate()
+            If TbEntidades_Dependentes.State = 1 AndAlso Not TbEntidades_Dependentes.BOF AndAlso Not TbEntidades_Dependentes.EOF Then TbEntidades_Dependentes.CancelUpdate()
             Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
 

@@ -257,7 +257,7 @@ Partial Public Class frm_Entidades_Funcionario_Salarios
         Catch ex As Exception
             ' This drops the pending AddNew or edits so the open recordset can be reused on the
             ' next save.
-            TbEntidades_Dependentes.CancelUpdate()
+            If TbEntidades_Dependentes.State = 1 AndAlso Not TbEntidades_Dependentes.BOF AndAlso Not TbEntidades_Dependentes.EOF Then TbEntidades_Dependentes.CancelUpdate()
             Trata_Erros(ex.Message & (vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name), Me.Name, Nothing)
         End Try
     End Sub

@@ -347,7 +347,7 @@ Public Class frm_Entidades_Grupos
         Catch ex As Exception
             ' Drops the pending AddNew or edit so the recordset is not left in edit mode for the
             ' next save.
-            TbGrupo.CancelUpdate()
+            If TbGrupo.State = 1 AndAlso Not TbGrupo.BOF AndAlso Not TbGrupo.EOF Then TbGrupo.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -331,7 +331,7 @@ Public Class frm_Entidades_Pedidos_Web
         Catch Ex As Exception
 
 
-            TbContratos_Gestao.CancelUpdate()
+            If TbContratos_Gestao.State = 1 AndAlso Not TbContratos_Gestao.BOF AndAlso Not TbContratos_Gestao.EOF Then TbContratos_Gestao.CancelUpdate()
 
             Trata_Erros(Ex.Message + Chr(13) + Reflection.MethodBase.GetCurrentMethod.Name, Me.Name)
         End Try

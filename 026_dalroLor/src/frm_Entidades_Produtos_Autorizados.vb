@@ -429,7 +429,7 @@ Public Class frm_Entidades_Produtos_Autorizados
 
             ' Drops a pending AddNew or field changes so the recordset is not left in edit mode
             ' after a failed save.
-            TbServicos_Autorizados.CancelUpdate()
+            If TbServicos_Autorizados.State = 1 AndAlso Not TbServicos_Autorizados.BOF AndAlso Not TbServicos_Autorizados.EOF Then TbServicos_Autorizados.CancelUpdate()
 
             Call Trata_Erros(Excecao.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 

@@ -512,7 +512,7 @@ Public Class frm_Entidades_Produtos_Policia_Federal
 
             ' Discards a pending AddNew or edit, so the recordset is not left in edit mode for the
             ' next save.
-            TbEntidades_Dependentes.CancelUpdate()
+            If TbEntidades_Dependentes.State = 1 AndAlso Not TbEntidades_Dependentes.BOF AndAlso Not TbEntidades_Dependentes.EOF Then TbEntidades_Dependentes.CancelUpdate()
 
             Call Trata_Erros(Ex.Message + vbCrLf + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try

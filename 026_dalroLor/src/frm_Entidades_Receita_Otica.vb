@@ -555,7 +555,7 @@ Public Class frm_Entidades_Receita_Otica
         Catch ex As Exception
             ' Discards the pending AddNew or field edits so they are not carried into the next
             ' Update on this recordset.
-            TbReceitas.CancelUpdate()
+            If TbReceitas.State = 1 AndAlso Not TbReceitas.BOF AndAlso Not TbReceitas.EOF Then TbReceitas.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Exit Sub
         End Try

@@ -409,7 +409,7 @@ Public Class frm_Entidades_Tabela_Frete_Vinculadas
         Catch ex As Exception
             ' Discards the pending AddNew or field edits so the recordset is not left mid-update
             ' after a failed save.
-            TbEntidades_Dependentes.CancelUpdate()
+            If TbEntidades_Dependentes.State = 1 AndAlso Not TbEntidades_Dependentes.BOF AndAlso Not TbEntidades_Dependentes.EOF Then TbEntidades_Dependentes.CancelUpdate()
             Trata_Erros(ex.Message & _
                    vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name)
         End Try

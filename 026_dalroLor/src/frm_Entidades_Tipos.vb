@@ -397,7 +397,7 @@ Public Class frm_Entidades_Tipos
         Catch ex As Exception
             ' Discards the pending AddNew or edit so the recordset is not left mid-update for the
             ' next save.
-            TblTipos.CancelUpdate()
+            If TblTipos.State = 1 AndAlso Not TblTipos.BOF AndAlso Not TblTipos.EOF Then TblTipos.CancelUpdate()
             Trata_Erros($"{ex.Message}{vbNewLine}Natureza do Evento: {System.Reflection.MethodInfo.GetCurrentMethod.Name}", Name)
         End Try
 

@@ -422,7 +422,7 @@ Public Class frm_Estados
         Catch ex As Exception
             ' Drops the pending AddNew or edit, so a failed save does not leave the recordset in
             ' edit mode.
-            TbEstados.CancelUpdate()
+            If TbEstados.State = 1 AndAlso Not TbEstados.BOF AndAlso Not TbEstados.EOF Then TbEstados.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & _
                              "Natureza do Evento: " & GetCurrentMethod.Name, _
                              Me.Name, _

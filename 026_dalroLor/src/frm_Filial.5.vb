@@ -521,7 +521,7 @@ Partial Public Class frm_Filial
         Catch ex As Exception
 
             'Cancela o AddNew
-            TbFilial.CancelUpdate()
+            If TbFilial.State = 1 AndAlso Not TbFilial.BOF AndAlso Not TbFilial.EOF Then TbFilial.CancelUpdate()
 
             ' By now any pending AddNew or field edit has been discarded, so the recordset holds
             ' no half-filled row.

@@ -154,7 +154,7 @@ Partial Public Class frm_Filial_Configuracoes_Importar_Folha_Pagamento
         Catch ex As Exception
             ' Discards a pending AddNew or pending edits so the recordset is not left in edit mode
             ' after a failed save.
-            TbConfiguracao_Pedidos.CancelUpdate()
+            If TbConfiguracao_Pedidos.State = 1 AndAlso Not TbConfiguracao_Pedidos.BOF AndAlso Not TbConfiguracao_Pedidos.EOF Then TbConfiguracao_Pedidos.CancelUpdate()
 
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try

@@ -254,7 +254,7 @@ Public Class frm_Filial_Configuracoes_Markup
         Catch ex As Exception
             ' Discards the pending AddNew or edits so the shared recordset is not left holding a
             ' half-filled row for the next save.
-            TbUsuarios_Teclas.CancelUpdate()
+            If TbUsuarios_Teclas.State = 1 AndAlso Not TbUsuarios_Teclas.BOF AndAlso Not TbUsuarios_Teclas.EOF Then TbUsuarios_Teclas.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & _
                              "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try

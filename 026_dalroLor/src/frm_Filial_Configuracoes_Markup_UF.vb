@@ -344,7 +344,7 @@ Public Class frm_Filial_Configuracoes_Markup_UF
 
             ' Discards a pending AddNew or pending edits, so the recordset is not left in edit
             ' mode after an error.
-            TbFicha_Tecnica_Itens.CancelUpdate()
+            If TbFicha_Tecnica_Itens.State = 1 AndAlso Not TbFicha_Tecnica_Itens.BOF AndAlso Not TbFicha_Tecnica_Itens.EOF Then TbFicha_Tecnica_Itens.CancelUpdate()
 
             Call Trata_Erros(EX.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 

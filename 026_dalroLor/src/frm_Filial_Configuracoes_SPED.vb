@@ -236,7 +236,7 @@ Public Class frm_Filial_Configuracoes_SPED
         Catch ex As Exception
             ' Discards pending field edits so the recordset is not left mid-edit for the next
             ' save.
-            TbUsuarios_Teclas.CancelUpdate()
+            If TbUsuarios_Teclas.State = 1 AndAlso Not TbUsuarios_Teclas.BOF AndAlso Not TbUsuarios_Teclas.EOF Then TbUsuarios_Teclas.CancelUpdate()
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -235,7 +235,7 @@ Public Class frm_Filial_Configuracoes_Serasa
         Catch ex As Exception
             ' Discards the pending field values so a failed Update does not leave a half-edited
             ' row in the open recordset.
-            TbConfiguracao_Serasa.CancelUpdate()
+            If TbConfiguracao_Serasa.State = 1 AndAlso Not TbConfiguracao_Serasa.BOF AndAlso Not TbConfiguracao_Serasa.EOF Then TbConfiguracao_Serasa.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name)
             Exit Sub
         End Try

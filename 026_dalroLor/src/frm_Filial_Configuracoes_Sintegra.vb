@@ -195,7 +195,7 @@ Public Class frm_Filial_Configuracoes_Sintegra
         Catch Ex As Exception
             ' Discards the field values not yet sent, so the recordset does not keep a half-filled
             ' record.
-            TbUsuarios_Teclas.CancelUpdate()
+            If TbUsuarios_Teclas.State = 1 AndAlso Not TbUsuarios_Teclas.BOF AndAlso Not TbUsuarios_Teclas.EOF Then TbUsuarios_Teclas.CancelUpdate()
             Trata_Erros(Ex.Message + vbNewLine + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

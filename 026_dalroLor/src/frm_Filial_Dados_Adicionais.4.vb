@@ -227,7 +227,7 @@ Partial Public Class frm_Filial_Dados_Adicionais
             frm_Principal.st_Status.Text = "Pronto."
 
         Catch ex As Exception
-            Tb_DadosAdicionais.CancelUpdate()
+            If Tb_DadosAdicionais.State = 1 AndAlso Not Tb_DadosAdicionais.BOF AndAlso Not Tb_DadosAdicionais.EOF Then Tb_DadosAdicionais.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name(), Me.Name, Nothing)
         End Try
     End Sub

@@ -327,7 +327,7 @@ Public Class frm_Filial_Receita_Crea
 
         Catch EX As Exception
 
-            TbSubGrupo.CancelUpdate()
+            If TbSubGrupo.State = 1 AndAlso Not TbSubGrupo.BOF AndAlso Not TbSubGrupo.EOF Then TbSubGrupo.CancelUpdate()
             Trata_Erros(EX.Message & vbNewLine &
                         "Natureza do Evento: " &
                         System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)

@@ -434,7 +434,7 @@ Partial Public Class frm_Filial_Serie_NF
         Catch ex As Exception
             ' Discards the pending field changes so a failed save does not leave an edited row in
             ' the recordset.
-            TbSerie_NF.CancelUpdate()
+            If TbSerie_NF.State = 1 AndAlso Not TbSerie_NF.BOF AndAlso Not TbSerie_NF.EOF Then TbSerie_NF.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

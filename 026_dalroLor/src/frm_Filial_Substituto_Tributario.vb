@@ -448,7 +448,7 @@ Public Class frm_Filial_Substituto_Tributario
         Catch ex As Exception
             ' Discards a pending AddNew or pending field changes so the next save does not start
             ' on a half-filled row.
-            TbMateriais_FornecedorItens.CancelUpdate()
+            If TbMateriais_FornecedorItens.State = 1 AndAlso Not TbMateriais_FornecedorItens.BOF AndAlso Not TbMateriais_FornecedorItens.EOF Then TbMateriais_FornecedorItens.CancelUpdate()
             Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
         End Try
     End Sub

@@ -340,7 +340,7 @@ Public Class frm_FinalidadeSaida
         Catch ex As Exception
             ' This drops a pending AddNew or field edits, so a failed save does not leave the
             ' recordset half-edited for the next attempt.
-            TbFinalidadeSaida.CancelUpdate()
+            If TbFinalidadeSaida.State = 1 AndAlso Not TbFinalidadeSaida.BOF AndAlso Not TbFinalidadeSaida.EOF Then TbFinalidadeSaida.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Name, Nothing)
         End Try
     End Sub

@@ -104,7 +104,7 @@ Partial Public Class frm_Financeiro_Acerto_Cooperados
         Catch ex As Exception
             ' Rows already saved by Update stay in the table. Only the row still pending is
             ' discarded.
-            rst_Baixa.CancelUpdate()
+            If rst_Baixa.State = 1 AndAlso Not rst_Baixa.BOF AndAlso Not rst_Baixa.EOF Then rst_Baixa.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & _
                         "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, _
                         Me.Name, Nothing)
@@ -191,7 +191,7 @@ Partial Public Class frm_Financeiro_Acerto_Cooperados
             Application.DoEvents()
 
         Catch ex As Exception
-            rst_Baixa.CancelUpdate()
+            If rst_Baixa.State = 1 AndAlso Not rst_Baixa.BOF AndAlso Not rst_Baixa.EOF Then rst_Baixa.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & _
                         "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, _
                         Me.Name, Nothing)

@@ -1164,7 +1164,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa
             Call CarregarTotalizador()
 
         Catch ex As Exception
-            TbFinanceiroBaixaTitulos.CancelUpdate()
+            If TbFinanceiroBaixaTitulos.State = 1 AndAlso Not TbFinanceiroBaixaTitulos.BOF AndAlso Not TbFinanceiroBaixaTitulos.EOF Then TbFinanceiroBaixaTitulos.CancelUpdate()
             If ex.Message.Contains("FK_TBL_FINANCEIRO_CONTA_CORRENTE_LANCAMENTOS_DIARIOS_CD_CONTA_CORRENTE") Then
                 MsgBox($"Atenção!{vbCrLf}Forma de pagamento utilizada gera Lançamento Diário referente a Tarifa do Cartão.{vbCrLf}É necessário informar a Conta Corrente para tarifa no Cadastro da Empresa!", MsgBoxStyle.Information, My.Application.Info.Title)
             Else

@@ -365,7 +365,7 @@ Public Class frm_Financeiro_Boletos_Carteira
         Catch ex As Exception
             ' Drops the pending AddNew or edits so the recordset is not left in edit mode after a
             ' failure.
-            TbBoleto_Carteira.CancelUpdate()
+            If TbBoleto_Carteira.State = 1 AndAlso Not TbBoleto_Carteira.BOF AndAlso Not TbBoleto_Carteira.EOF Then TbBoleto_Carteira.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name)
         End Try
     End Sub

@@ -379,7 +379,7 @@ Public Class frm_Financeiro_Boletos_Comando
             '
         Catch ex As Exception
             ' Discards a pending AddNew or field edit so the recordset is not left in edit mode.
-            TbBoleto_Carteira.CancelUpdate()
+            If TbBoleto_Carteira.State = 1 AndAlso Not TbBoleto_Carteira.BOF AndAlso Not TbBoleto_Carteira.EOF Then TbBoleto_Carteira.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
         '

@@ -465,7 +465,7 @@ Public Class frm_Financeiro_Boletos_Especies
         Catch ex As Exception
             ' Pending AddNew or field edits are discarded so that the next save does not start on
             ' a half-edited row.
-            TbBoleto_Carteira.CancelUpdate()
+            If TbBoleto_Carteira.State = 1 AndAlso Not TbBoleto_Carteira.BOF AndAlso Not TbBoleto_Carteira.EOF Then TbBoleto_Carteira.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine &
                            "Natureza do Evento: " &
                            System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)

@@ -400,7 +400,7 @@ Public Class frm_Financeiro_Boletos_Intrucoes
             frm_Principal.st_Status.Text = "Pronto."
 
         Catch ex As Exception
-            TbBoleto_Carteira.CancelUpdate()
+            If TbBoleto_Carteira.State = 1 AndAlso Not TbBoleto_Carteira.BOF AndAlso Not TbBoleto_Carteira.EOF Then TbBoleto_Carteira.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine &
                         "Natureza do Evento: " & Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name)
         End Try

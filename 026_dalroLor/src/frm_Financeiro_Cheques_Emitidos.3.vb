@@ -388,7 +388,7 @@ $"CAST('{LancamentoOriginal.ToString("s")}' AS DATE), DS_NOMINAL, DS_UTILIZACAO,
                 frm_Principal.st_Status.Text = "Pronto."
             End If
         Catch ex As Exception
-            TbChequeEmitidos.CancelUpdate()
+            If TbChequeEmitidos.State = 1 AndAlso Not TbChequeEmitidos.BOF AndAlso Not TbChequeEmitidos.EOF Then TbChequeEmitidos.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza Do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
     End Sub

@@ -316,7 +316,7 @@ Public Class frm_Financeiro_Cheques_Linhas
         Catch Ex As Exception
             ' Discards the pending AddNew or edit so the recordset is not left in edit mode for
             ' the next save.
-            TbLinha_Cheque.CancelUpdate()
+            If TbLinha_Cheque.State = 1 AndAlso Not TbLinha_Cheque.BOF AndAlso Not TbLinha_Cheque.EOF Then TbLinha_Cheque.CancelUpdate()
             Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

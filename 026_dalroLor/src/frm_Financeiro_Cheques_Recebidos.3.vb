@@ -274,7 +274,7 @@ Partial Public Class frm_Financeiro_Cheques_Recebidos
         Catch ex As Exception
             ' Discards pending field changes, so the next save does not start from a half-edited
             ' row.
-            TbChequeRecebidos.CancelUpdate()
+            If TbChequeRecebidos.State = 1 AndAlso Not TbChequeRecebidos.BOF AndAlso Not TbChequeRecebidos.EOF Then TbChequeRecebidos.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
 

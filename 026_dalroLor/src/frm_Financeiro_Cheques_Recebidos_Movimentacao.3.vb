@@ -158,7 +158,7 @@ Partial Public Class frm_Financeiro_Cheques_Recebidos_Movimentacao
         Catch ex As Exception
             ' Drops the pending AddNew or edit so the recordset is not left in edit mode after a
             ' failure.
-            TbSolicitacaoItens.CancelUpdate()
+            If TbSolicitacaoItens.State = 1 AndAlso Not TbSolicitacaoItens.BOF AndAlso Not TbSolicitacaoItens.EOF Then TbSolicitacaoItens.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

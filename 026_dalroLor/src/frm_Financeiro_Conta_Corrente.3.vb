@@ -197,7 +197,7 @@ Partial Public Class frm_Financeiro_Conta_Corrente
         Catch ex As Exception
             ' This discards the field values assigned during this attempt so they are not left
             ' pending on the recordset.
-            TbUnidade.CancelUpdate()
+            If TbUnidade.State = 1 AndAlso Not TbUnidade.BOF AndAlso Not TbUnidade.EOF Then TbUnidade.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & _
                         "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try

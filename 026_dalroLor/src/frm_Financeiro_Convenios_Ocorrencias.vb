@@ -452,7 +452,7 @@ Public Class frm_Financeiro_Convenios_Ocorrencias
             '
         Catch ex As Exception
             '
-            TbBoleto_Carteira.CancelUpdate()
+            If TbBoleto_Carteira.State = 1 AndAlso Not TbBoleto_Carteira.BOF AndAlso Not TbBoleto_Carteira.EOF Then TbBoleto_Carteira.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza Do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             '
         End Try

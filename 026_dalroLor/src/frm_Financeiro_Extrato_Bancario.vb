@@ -298,7 +298,7 @@ Public Class frm_Financeiro_Extrato_Bancario
             Localizar()
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
-            TbTitulos_APagar.CancelUpdate()
+            If TbTitulos_APagar.State = 1 AndAlso Not TbTitulos_APagar.BOF AndAlso Not TbTitulos_APagar.EOF Then TbTitulos_APagar.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, Name)
         End Try
     End Sub

@@ -287,7 +287,7 @@ Partial Public Class frm_Financeiro_Lancamentos_Diarios
             End If
         Catch ex As Exception
             ' Discards pending field edits so the recordset is not left mid-edit after a failure.
-            TbTransferencias.CancelUpdate()
+            If TbTransferencias.State = 1 AndAlso Not TbTransferencias.BOF AndAlso Not TbTransferencias.EOF Then TbTransferencias.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -359,7 +359,7 @@ CONTR_BOTOES_02:
         Catch ex As Exception
             ' Discards a pending AddNew or field edits so TbMoeda is not left in edit mode after a
             ' failure.
-            TbMoeda.CancelUpdate()
+            If TbMoeda.State = 1 AndAlso Not TbMoeda.BOF AndAlso Not TbMoeda.EOF Then TbMoeda.CancelUpdate()
             Call Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)       'Mensagem de Erro
         End Try
     End Sub

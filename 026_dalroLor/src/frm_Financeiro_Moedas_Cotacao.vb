@@ -467,7 +467,7 @@ Public Class frm_Financeiro_Moedas_Cotacao
 
             st_Status.Text = "Pronto."
         Catch Ex As Exception
-            TbMoeda_Cotacao.CancelUpdate()
+            If TbMoeda_Cotacao.State = 1 AndAlso Not TbMoeda_Cotacao.BOF AndAlso Not TbMoeda_Cotacao.EOF Then TbMoeda_Cotacao.CancelUpdate()
             Trata_Erros(Ex.Message & vbNewLine & _
                        "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try

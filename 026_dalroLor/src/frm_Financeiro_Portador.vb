@@ -301,7 +301,7 @@ Public Class frm_Financeiro_Portador
         Catch ex As Exception
             ' Drops a pending AddNew or field edits, so the recordset is not left in edit mode for
             ' the next save.
-            TbPortador.CancelUpdate()
+            If TbPortador.State = 1 AndAlso Not TbPortador.BOF AndAlso Not TbPortador.EOF Then TbPortador.CancelUpdate()
             Call Trata_Erros(ex.Message & Chr(13) & Chr(10) & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name(), Me.Name, Nothing)
         End Try
     End Sub

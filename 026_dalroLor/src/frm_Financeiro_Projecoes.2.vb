@@ -372,7 +372,7 @@ Partial Public Class frm_Financeiro_Projecoes
         Catch ex As Exception
             ' TbProjecao is used here because tbGravar may already be Nothing. Pending field
             ' changes are discarded so a later save does not carry them over.
-            TbProjecao.CancelUpdate()
+            If TbProjecao.State = 1 AndAlso Not TbProjecao.BOF AndAlso Not TbProjecao.EOF Then TbProjecao.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -398,7 +398,7 @@ Public Class frm_Financeiro_Recibos
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
             ' Drops a pending AddNew or edit, so a later save does not carry a half-filled row.
-            TbRecibo.CancelUpdate()
+            If TbRecibo.State = 1 AndAlso Not TbRecibo.BOF AndAlso Not TbRecibo.EOF Then TbRecibo.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name,
                 Me.Name, Nothing)
         End Try

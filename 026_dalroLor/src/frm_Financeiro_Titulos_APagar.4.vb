@@ -214,7 +214,7 @@ Partial Public Class frm_Financeiro_Titulos_APagar
         Catch ex As Exception
             ' Discards pending field changes so a failed save does not leave the recordset
             ' mid-edit.
-            TbTitulos_APagar.CancelUpdate()
+            If TbTitulos_APagar.State = 1 AndAlso Not TbTitulos_APagar.BOF AndAlso Not TbTitulos_APagar.EOF Then TbTitulos_APagar.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

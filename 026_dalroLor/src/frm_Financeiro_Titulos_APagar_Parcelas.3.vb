@@ -360,7 +360,7 @@ Partial Public Class frm_Financeiro_Titulos_APagar_Parcelas
             'Status da Barra de Formulário
             st_Status.Text = "Pronto."
         Catch ex As Exception
-            TbTitulos_APagarParcelas.CancelUpdate()
+            If TbTitulos_APagarParcelas.State = 1 AndAlso Not TbTitulos_APagarParcelas.BOF AndAlso Not TbTitulos_APagarParcelas.EOF Then TbTitulos_APagarParcelas.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
         End Try
     End Sub

@@ -461,7 +461,7 @@ Partial Public Class frm_Financeiro_Titulos_AReceber
 
             ' Pending field edits are discarded so a failed save leaves no half-filled record in
             ' the recordset.
-            TbTitulos_AReceber.CancelUpdate()
+            If TbTitulos_AReceber.State = 1 AndAlso Not TbTitulos_AReceber.BOF AndAlso Not TbTitulos_AReceber.EOF Then TbTitulos_AReceber.CancelUpdate()
 
             Trata_Erros($"{ex.Message}{vbNewLine}Natureza do Evento: {Reflection.MethodBase.GetCurrentMethod.Name}", Name, Nothing)
 

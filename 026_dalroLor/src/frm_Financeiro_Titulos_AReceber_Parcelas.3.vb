@@ -361,7 +361,7 @@ Partial Public Class frm_Financeiro_Titulos_AReceber_Parcelas
         Catch ex As Exception
             ' Discards the field changes not yet written, so the recordset is not left halfway
             ' through an edit.
-            TbTitulos_AReceberParcelas.CancelUpdate()
+            If TbTitulos_AReceberParcelas.State = 1 AndAlso Not TbTitulos_AReceberParcelas.BOF AndAlso Not TbTitulos_AReceberParcelas.EOF Then TbTitulos_AReceberParcelas.CancelUpdate()
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
     End Sub

@@ -309,7 +309,7 @@ Partial Public Class frm_Forma_Pagamento
             ' Any failure after AddNew or field assignment discards the uncommitted changes, so
             ' the recordset is not left in edit mode for the next save. Validation failures leave
             ' earlier through Exit Sub and never reach this point.
-            TbFrPagto.CancelUpdate()
+            If TbFrPagto.State = 1 AndAlso Not TbFrPagto.BOF AndAlso Not TbFrPagto.EOF Then TbFrPagto.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
 

@@ -386,7 +386,7 @@ Public Class frm_Forma_Pagamento_Descontos
         Catch ex As Exception
             ' Pending field changes are discarded so a failed save does not leave the row
             ' half-edited for the next attempt.
-            TbEntidades_Dependentes.CancelUpdate()
+            If TbEntidades_Dependentes.State = 1 AndAlso Not TbEntidades_Dependentes.BOF AndAlso Not TbEntidades_Dependentes.EOF Then TbEntidades_Dependentes.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

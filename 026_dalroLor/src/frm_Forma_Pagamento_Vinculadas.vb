@@ -435,7 +435,7 @@ Public Class frm_Forma_Pagamento_Vinculadas
         Catch Ex As Exception
             ' Discards a pending AddNew or edit so the shared recordset is not left in edit mode
             ' after a failure.
-            TbEntidades_Dependentes.CancelUpdate()
+            If TbEntidades_Dependentes.State = 1 AndAlso Not TbEntidades_Dependentes.BOF AndAlso Not TbEntidades_Dependentes.EOF Then TbEntidades_Dependentes.CancelUpdate()
             Procedures.Trata_Erros(Ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -358,7 +358,7 @@ Finaliza:
         Catch ex As Exception
             ' Discards the pending AddNew or edit so the recordset is not left in edit mode after
             ' a failure.
-            TbFormularios.CancelUpdate()
+            If TbFormularios.State = 1 AndAlso Not TbFormularios.BOF AndAlso Not TbFormularios.EOF Then TbFormularios.CancelUpdate()
 
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try

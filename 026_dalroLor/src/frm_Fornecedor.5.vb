@@ -479,7 +479,7 @@ Partial Public Class frm_Fornecedor
             ' This also runs when an error happens after Update. By then the supplier row is
             ' already stored, and only the advance-account or accounting steps are missing. The
             ' status bar then keeps its last message instead of "Pronto.".
-            TbClientes.CancelUpdate()
+            If TbClientes.State = 1 AndAlso Not TbClientes.BOF AndAlso Not TbClientes.EOF Then TbClientes.CancelUpdate()
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

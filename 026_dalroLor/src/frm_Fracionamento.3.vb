@@ -123,7 +123,7 @@ Partial Public Class frm_Fracionamento
         Catch ex As Exception
             ' This discards a pending AddNew or edit so the failed save leaves no half-filled row
             ' behind.
-            TbFracionamento.CancelUpdate()
+            If TbFracionamento.State = 1 AndAlso Not TbFracionamento.BOF AndAlso Not TbFracionamento.EOF Then TbFracionamento.CancelUpdate()
             TbFracionamento.Close()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try

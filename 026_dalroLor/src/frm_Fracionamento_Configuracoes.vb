@@ -367,7 +367,7 @@ Public Class frm_Fracionamento_Configuracoes
         Catch Except As Exception
             ' This discards a pending AddNew or edit so the recordset is not left in edit mode
             ' after a failed save.
-            TbConfiguracao_Pedidos.CancelUpdate()
+            If TbConfiguracao_Pedidos.State = 1 AndAlso Not TbConfiguracao_Pedidos.BOF AndAlso Not TbConfiguracao_Pedidos.EOF Then TbConfiguracao_Pedidos.CancelUpdate()
 
             Call Trata_Erros(Except.Message + vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name)
         End Try

@@ -146,7 +146,7 @@ Partial Public Class frm_Fracionamento_Saida
         Catch ex As Exception
             ' This discards a pending AddNew or a partial edit, so the recordset is not left in
             ' edit mode.
-            TbFracionamento_Saida.CancelUpdate()
+            If TbFracionamento_Saida.State = 1 AndAlso Not TbFracionamento_Saida.BOF AndAlso Not TbFracionamento_Saida.EOF Then TbFracionamento_Saida.CancelUpdate()
             Trata_Erros(ex.Message & ControlChars.CrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

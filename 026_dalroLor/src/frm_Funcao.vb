@@ -362,7 +362,7 @@ Public Class frm_Funcao
 
             frm_Principal.st_Status.Text = "Pronto."
         Catch Ex As Exception
-            TbFuncao.CancelUpdate()
+            If TbFuncao.State = 1 AndAlso Not TbFuncao.BOF AndAlso Not TbFuncao.EOF Then TbFuncao.CancelUpdate()
 
             call Trata_Erros(Ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name )
         End Try

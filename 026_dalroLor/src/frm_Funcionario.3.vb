@@ -334,7 +334,7 @@ Partial Public Class frm_Funcionario
 			frm_Principal.st_Status.Text = "Pronto."
 
 		Catch Ex As Exception
-			TbFuncionario.CancelUpdate()
+			If TbFuncionario.State = 1 AndAlso Not TbFuncionario.BOF AndAlso Not TbFuncionario.EOF Then TbFuncionario.CancelUpdate()
 			Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 		End Try
 

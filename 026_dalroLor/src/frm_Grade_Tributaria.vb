@@ -380,7 +380,7 @@ Public Class frm_Grade_Tributaria
             frm_Principal.st_Status.Text = "Pronto."
 
         Catch ex As System.Exception
-            TbGrade.CancelUpdate()
+            If TbGrade.State = 1 AndAlso Not TbGrade.BOF AndAlso Not TbGrade.EOF Then TbGrade.CancelUpdate()
 
             Call Trata_Erros(ex.Message & vbNewLine &
                              "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name,

@@ -112,7 +112,7 @@ Partial Public Class frm_Grade_Tributaria_Itens
         Catch Ex As Exception
             ' Discards a pending AddNew or field edits so the recordset is not left in edit mode
             ' after a failure.
-            TbValorPautaItens.CancelUpdate()
+            If TbValorPautaItens.State = 1 AndAlso Not TbValorPautaItens.BOF AndAlso Not TbValorPautaItens.EOF Then TbValorPautaItens.CancelUpdate()
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

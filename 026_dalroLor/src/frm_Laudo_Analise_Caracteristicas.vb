@@ -415,7 +415,7 @@ Public Class frm_Laudo_Analise_Caracteristicas
             frm_Principal.st_Status.Text = "Pronto."
 
         Catch ex As Exception
-            TbCaracteristicas.CancelUpdate()
+            If TbCaracteristicas.State = 1 AndAlso Not TbCaracteristicas.BOF AndAlso Not TbCaracteristicas.EOF Then TbCaracteristicas.CancelUpdate()
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Name, Nothing)
         End Try
     End Sub

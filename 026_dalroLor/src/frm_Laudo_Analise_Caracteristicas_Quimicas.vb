@@ -381,7 +381,7 @@ Public Class frm_Laudo_Analise_Caracteristicas_Quimicas
         Catch ex As Exception
             ' Drops the pending AddNew or field edits so the recordset is not left mid-update
             ' after a failed save.
-            TbLaudoItens.CancelUpdate()
+            If TbLaudoItens.State = 1 AndAlso Not TbLaudoItens.BOF AndAlso Not TbLaudoItens.EOF Then TbLaudoItens.CancelUpdate()
 
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
         End Try

@@ -368,7 +368,7 @@ Public Class frm_Materiais_Agregados
         Catch ex As Exception
             ' Drops the pending changes on the recordset so a failed save does not stay in its
             ' edit buffer.
-            frm_Materiais_Agregados_Itens.CancelUpdate()
+            If frm_Materiais_Agregados_Itens.State = 1 AndAlso Not frm_Materiais_Agregados_Itens.BOF AndAlso Not frm_Materiais_Agregados_Itens.EOF Then frm_Materiais_Agregados_Itens.CancelUpdate()
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

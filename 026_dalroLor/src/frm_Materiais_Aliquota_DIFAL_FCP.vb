@@ -328,7 +328,7 @@ Public Class frm_Materiais_Aliquota_DIFAL_FCP
         Catch ex As Exception
             ' A failed save discards the pending AddNew or field changes, so the shared recordset
             ' is not left mid-edit for the next Open.
-            TbEntidades_Dependentes.CancelUpdate()
+            If TbEntidades_Dependentes.State = 1 AndAlso Not TbEntidades_Dependentes.BOF AndAlso Not TbEntidades_Dependentes.EOF Then TbEntidades_Dependentes.CancelUpdate()
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

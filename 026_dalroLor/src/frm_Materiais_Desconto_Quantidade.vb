@@ -273,7 +273,7 @@ Public Class frm_Materiais_Desconto_Quantidade
         Catch ex As Exception
             ' Discards the pending AddNew or edit, so the recordset does not carry half-written
             ' values into the next save.
-            TbMateriais_Desconto_Quantidade.CancelUpdate()
+            If TbMateriais_Desconto_Quantidade.State = 1 AndAlso Not TbMateriais_Desconto_Quantidade.BOF AndAlso Not TbMateriais_Desconto_Quantidade.EOF Then TbMateriais_Desconto_Quantidade.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -493,7 +493,7 @@ Public Class frm_Materiais_Marca
         Catch EX As System.Exception
             ' Drops a pending AddNew or field edits so the recordset is not left in edit mode
             ' after a failed save.
-            TbMarca.CancelUpdate()
+            If TbMarca.State = 1 AndAlso Not TbMarca.BOF AndAlso Not TbMarca.EOF Then TbMarca.CancelUpdate()
             Trata_Erros(EX.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

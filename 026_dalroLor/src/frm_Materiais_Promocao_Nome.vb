@@ -425,7 +425,7 @@ Public Class frm_Materiais_Promocao_Nome
 
         Catch ex As Exception
             'REVERTE E DESFAZ A GRAVAÇÃO CASO ALGUEM OCORRA UM ERRO EVITANDO GRAVAÇÃO PARCIAL
-            TbGenero.CancelUpdate()
+            If TbGenero.State = 1 AndAlso Not TbGenero.BOF AndAlso Not TbGenero.EOF Then TbGenero.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -282,7 +282,7 @@ Public Class frm_Materiais_SubGrupo_Desconto_Quantidade
       Catch ex As Exception
          ' Discards the pending AddNew or field changes so the recordset does not stay in edit
          ' mode after an error.
-         TbMateriais_Desconto_Quantidade.CancelUpdate()
+         If TbMateriais_Desconto_Quantidade.State = 1 AndAlso Not TbMateriais_Desconto_Quantidade.BOF AndAlso Not TbMateriais_Desconto_Quantidade.EOF Then TbMateriais_Desconto_Quantidade.CancelUpdate()
          Call Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
       End Try
    End Sub

@@ -291,7 +291,7 @@ Public Class frm_Materiais_Tipo_Garantia
             My.Forms.frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
             ' Discards a pending AddNew or field edits so the recordset is not left mid-update.
-            TbTipo_Garantia.CancelUpdate()
+            If TbTipo_Garantia.State = 1 AndAlso Not TbTipo_Garantia.BOF AndAlso Not TbTipo_Garantia.EOF Then TbTipo_Garantia.CancelUpdate()
             Procedures.Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

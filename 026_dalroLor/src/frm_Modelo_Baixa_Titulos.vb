@@ -550,7 +550,7 @@ Public Class frm_Modelo_Baixa_Titulos
         Catch ex As Exception
             ' This discards a pending AddNew or field edits, so the shared recordset is not left
             ' mid-edit for the next save.
-            TbModeloBaixa.CancelUpdate()
+            If TbModeloBaixa.State = 1 AndAlso Not TbModeloBaixa.BOF AndAlso Not TbModeloBaixa.EOF Then TbModeloBaixa.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
     End Sub

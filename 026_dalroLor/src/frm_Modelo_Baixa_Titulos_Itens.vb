@@ -494,7 +494,7 @@ Public Class frm_Modelo_Baixa_Titulos_Itens
         Catch ex As Exception
             ' Drops a pending AddNew or edit so that the recordset is not left in edit mode for
             ' the next save.
-            TbModeloBaixaItens.CancelUpdate()
+            If TbModeloBaixaItens.State = 1 AndAlso Not TbModeloBaixaItens.BOF AndAlso Not TbModeloBaixaItens.EOF Then TbModeloBaixaItens.CancelUpdate()
             Trata_Erros(ex.Message + ControlChars.CrLf + "Natureza do Evento: " + System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

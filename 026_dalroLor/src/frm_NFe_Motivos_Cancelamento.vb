@@ -355,7 +355,7 @@ Public Class frm_NFe_Motivos_Cancelamento
 
             ' This discards the pending AddNew or field edits, so the recordset is not left in
             ' edit mode for the next save.
-            TbMotivo.CancelUpdate()
+            If TbMotivo.State = 1 AndAlso Not TbMotivo.BOF AndAlso Not TbMotivo.EOF Then TbMotivo.CancelUpdate()
 
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
 

@@ -427,7 +427,7 @@ Public Class frm_NotaFiscal_Entrada_Documento_Arrecadacao
         Catch Ex As Exception
             ' Drops the pending AddNew or field edits, so a failed save does not leave the
             ' recordset in the middle of an edit.
-            TbNFEntradaItens.CancelUpdate()
+            If TbNFEntradaItens.State = 1 AndAlso Not TbNFEntradaItens.BOF AndAlso Not TbNFEntradaItens.EOF Then TbNFEntradaItens.CancelUpdate()
             Trata_Erros(Ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -346,7 +346,7 @@ Public Class frm_NotaFiscal_Entrada_Informacao_Importacao
         Catch ex As Exception
             ' Discards the pending AddNew or edit so the shared recordset is not left holding a
             ' half-filled row.
-            TbSolicitacaoItens.CancelUpdate()
+            If TbSolicitacaoItens.State = 1 AndAlso Not TbSolicitacaoItens.BOF AndAlso Not TbSolicitacaoItens.EOF Then TbSolicitacaoItens.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod.Name, Name, Nothing)
         End Try
     End Sub

@@ -365,7 +365,7 @@ Public Class frm_Notas_Faturamento_Complementar
             st_Status.Text = "Pronto."
 
         Catch ex As Exception
-            TbNFEntradaParcelas.CancelUpdate()
+            If TbNFEntradaParcelas.State = 1 AndAlso Not TbNFEntradaParcelas.BOF AndAlso Not TbNFEntradaParcelas.EOF Then TbNFEntradaParcelas.CancelUpdate()
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
 

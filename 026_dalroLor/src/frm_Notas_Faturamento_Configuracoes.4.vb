@@ -351,7 +351,7 @@ Partial Public Class frm_Notas_Faturamento_Configuracoes
             ' A failure can happen midway through the field assignments, or at Update.
             ' CancelUpdate drops the pending new or edited row, so the recordset is not left in
             ' add or edit mode with half-filled values for the next save.
-            TbConfiguracaoFaturamento.CancelUpdate()
+            If TbConfiguracaoFaturamento.State = 1 AndAlso Not TbConfiguracaoFaturamento.BOF AndAlso Not TbConfiguracaoFaturamento.EOF Then TbConfiguracaoFaturamento.CancelUpdate()
             ' The method name is added to the message so the error log shows where the save
             ' failed.
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)

@@ -276,7 +276,7 @@ Public Class frm_Notas_Faturamento_Contratos_Vinculados
             End If
             st_Status.Text = "Pronto."
         Catch ex As Exception
-            TbEntidades_Dependentes.CancelUpdate()
+            If TbEntidades_Dependentes.State = 1 AndAlso Not TbEntidades_Dependentes.BOF AndAlso Not TbEntidades_Dependentes.EOF Then TbEntidades_Dependentes.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name)
         End Try
     End Sub

@@ -339,7 +339,7 @@ Public Class frm_Notas_Faturamento_DMED
         Catch ex As System.Exception
             ' Discards pending field changes so the recordset does not stay in edit mode after a
             ' failed save.
-            TbNFEntradaParcelas.CancelUpdate()
+            If TbNFEntradaParcelas.State = 1 AndAlso Not TbNFEntradaParcelas.BOF AndAlso Not TbNFEntradaParcelas.EOF Then TbNFEntradaParcelas.CancelUpdate()
             Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -321,7 +321,7 @@ Public Class frm_Notas_Faturamento_Dados_Agropecuarios
             Localizar()
 
         Catch EX As Exception
-            TabelaDadosAgropecuarios.CancelUpdate()
+            If TabelaDadosAgropecuarios.State = 1 AndAlso Not TabelaDadosAgropecuarios.BOF AndAlso Not TabelaDadosAgropecuarios.EOF Then TabelaDadosAgropecuarios.CancelUpdate()
             Trata_Erros(EX.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

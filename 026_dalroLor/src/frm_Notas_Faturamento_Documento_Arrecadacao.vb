@@ -472,7 +472,7 @@ Sair_Menu:
         Catch ex As Exception
             ' Discards a pending AddNew or field edits so the shared recordset is not left in edit
             ' mode for the next save.
-            TbNFEntradaItens.CancelUpdate()
+            If TbNFEntradaItens.State = 1 AndAlso Not TbNFEntradaItens.BOF AndAlso Not TbNFEntradaItens.EOF Then TbNFEntradaItens.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Name)
         End Try
 

@@ -189,7 +189,7 @@ Partial Public Class frm_Notas_Faturamento_Exportacao
         Catch ex As Exception
             ' Discards a pending AddNew or edit so the recordset is not left mid-update for the
             ' next save.
-            TbSolicitacaoItens.CancelUpdate()
+            If TbSolicitacaoItens.State = 1 AndAlso Not TbSolicitacaoItens.BOF AndAlso Not TbSolicitacaoItens.EOF Then TbSolicitacaoItens.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -697,7 +697,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
         Catch ex As Exception
             ' Errors after Update at 492 leave the item row written but skip the later tax, note
             ' and payment steps. Errors before it discard the pending row changes.
-            TbNotaFaturamentoItens.CancelUpdate()
+            If TbNotaFaturamentoItens.State = 1 AndAlso Not TbNotaFaturamentoItens.BOF AndAlso Not TbNotaFaturamentoItens.EOF Then TbNotaFaturamentoItens.CancelUpdate()
 
             Trata_Erros(ex.Message & vbNewLine & "Natureza Do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try

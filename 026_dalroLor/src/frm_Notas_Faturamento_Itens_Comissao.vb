@@ -398,7 +398,7 @@ Public Class frm_Notas_Faturamento_Itens_Comissao
         Catch ex As Exception
             ' Discards a pending AddNew or edit so the recordset does not stay in edit mode after
             ' a failed save.
-            TbComissaoItens.CancelUpdate()
+            If TbComissaoItens.State = 1 AndAlso Not TbComissaoItens.BOF AndAlso Not TbComissaoItens.EOF Then TbComissaoItens.CancelUpdate()
             Call Trata_Erros(ex.Message & vbCrLf &
                              "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try

@@ -353,7 +353,7 @@ Public Class frm_Notas_Faturamento_Itens_Dados_Adicionais
         Catch ex As Exception
             ' This discards pending field changes so the shared cursor is not left in edit mode
             ' after a failure.
-            Tb_DadosAdicionais.CancelUpdate()
+            If Tb_DadosAdicionais.State = 1 AndAlso Not Tb_DadosAdicionais.BOF AndAlso Not Tb_DadosAdicionais.EOF Then Tb_DadosAdicionais.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -430,7 +430,7 @@ Public Class frm_Notas_Faturamento_Itens_Exportacao_Draw
 
             ' This discards a pending AddNew or field changes, so the shared recordset is not left
             ' in edit mode for the next save.
-            TbComissaoItens.CancelUpdate()
+            If TbComissaoItens.State = 1 AndAlso Not TbComissaoItens.BOF AndAlso Not TbComissaoItens.EOF Then TbComissaoItens.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
 
         End Try

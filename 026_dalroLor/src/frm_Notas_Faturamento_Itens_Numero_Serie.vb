@@ -452,7 +452,7 @@ Public Class frm_Notas_Faturamento_Itens_Numero_Serie
             frm_Principal.st_Status.Text = "Pronto."
 
         Catch ex As Exception
-            TbSerie.CancelUpdate()
+            If TbSerie.State = 1 AndAlso Not TbSerie.BOF AndAlso Not TbSerie.EOF Then TbSerie.CancelUpdate()
 
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name)
         End Try

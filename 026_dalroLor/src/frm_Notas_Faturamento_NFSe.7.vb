@@ -329,7 +329,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
         Catch ex As Exception
             ' If a failure happens after Update, for example in the tax or payment steps,
             ' CancelUpdate does not undo the header that was already saved.
-            TbNotaFaturamento.CancelUpdate()
+            If TbNotaFaturamento.State = 1 AndAlso Not TbNotaFaturamento.BOF AndAlso Not TbNotaFaturamento.EOF Then TbNotaFaturamento.CancelUpdate()
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, Name, Nothing)
         End Try
     End Sub

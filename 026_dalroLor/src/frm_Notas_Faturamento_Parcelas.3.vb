@@ -273,7 +273,7 @@ Partial Public Class frm_Notas_Faturamento_Parcelas
             st_Status.Text = MENSAGEM_ALTERAR
 
         Catch ex As Exception
-            TbNotaFaturamentoParcelas.CancelUpdate()
+            If TbNotaFaturamentoParcelas.State = 1 AndAlso Not TbNotaFaturamentoParcelas.BOF AndAlso Not TbNotaFaturamentoParcelas.EOF Then TbNotaFaturamentoParcelas.CancelUpdate()
             Procedures.Trata_Erros(ex.Message & ".Erro em " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name)
         End Try
     End Sub

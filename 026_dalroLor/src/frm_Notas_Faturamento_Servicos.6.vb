@@ -273,7 +273,7 @@ Partial Public Class frm_Notas_Faturamento_Servicos
         Catch X_Exception As Exception
             ' Discards the pending field changes so the reused recordset is not left mid-edit
             ' after a failure.
-            TbNotaFaturamentoServicos.CancelUpdate()
+            If TbNotaFaturamentoServicos.State = 1 AndAlso Not TbNotaFaturamentoServicos.BOF AndAlso Not TbNotaFaturamentoServicos.EOF Then TbNotaFaturamentoServicos.CancelUpdate()
             Trata_Erros(X_Exception.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
         End Try
 

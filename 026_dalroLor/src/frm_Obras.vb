@@ -462,7 +462,7 @@ Public Class frm_Obras
         Catch ex As Exception
             ' Discards the pending field values so the recordset is not left in the middle of an
             ' edit.
-            TbObras.CancelUpdate()
+            If TbObras.State = 1 AndAlso Not TbObras.BOF AndAlso Not TbObras.EOF Then TbObras.CancelUpdate()
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Name, Nothing)
         End Try
 

@@ -577,7 +577,7 @@ Partial Public Class frm_Orcamentos
         Catch ex As Exception
             ' Discards only pending recordset edits. SQL already run against the items or the
             ' header stays applied.
-            TbOrcamentos.CancelUpdate()
+            If TbOrcamentos.State = 1 AndAlso Not TbOrcamentos.BOF AndAlso Not TbOrcamentos.EOF Then TbOrcamentos.CancelUpdate()
             Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

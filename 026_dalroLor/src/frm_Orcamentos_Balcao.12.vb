@@ -899,7 +899,7 @@ Partial Public Class frm_Orcamentos_Balcao
         Catch ex As EstoqueExcessao
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, My.Application.Info.Title)
         Catch err As Exception
-            TbItens.CancelUpdate()
+            If TbItens.State = 1 AndAlso Not TbItens.BOF AndAlso Not TbItens.EOF Then TbItens.CancelUpdate()
             Call Trata_Erros(err.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

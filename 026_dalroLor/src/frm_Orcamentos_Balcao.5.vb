@@ -596,7 +596,7 @@ Partial Public Class frm_Orcamentos_Balcao
             Carrega_Grid_Itens()
             Carrega_Totais_NF()
         Catch ex As Exception
-            TbCabecalho.CancelUpdate()
+            If TbCabecalho.State = 1 AndAlso Not TbCabecalho.BOF AndAlso Not TbCabecalho.EOF Then TbCabecalho.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name)
         End Try
     End Sub

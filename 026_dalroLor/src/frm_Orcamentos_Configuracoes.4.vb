@@ -258,7 +258,7 @@ Partial Public Class frm_Orcamentos_Configuracoes
         Catch ex As Exception
             ' Discards the pending AddNew or field edits. Without this, the next save would reuse
             ' a recordset still in edit mode.
-            TbConfiguracao_Pedidos.CancelUpdate()
+            If TbConfiguracao_Pedidos.State = 1 AndAlso Not TbConfiguracao_Pedidos.BOF AndAlso Not TbConfiguracao_Pedidos.EOF Then TbConfiguracao_Pedidos.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
 

@@ -263,7 +263,7 @@ Partial Public Class frm_Orcamentos_Parcelas
 
         Catch ex As Exception
             ' Drops a pending AddNew or field changes so the recordset is not left mid-edit.
-            TbOrcamentoParcelas.CancelUpdate()
+            If TbOrcamentoParcelas.State = 1 AndAlso Not TbOrcamentoParcelas.BOF AndAlso Not TbOrcamentoParcelas.EOF Then TbOrcamentoParcelas.CancelUpdate()
             Call Trata_Erros(ex.Message & " - " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
 
         End Try

@@ -282,7 +282,7 @@ Partial Public Class frm_Orcamentos_Servicos
         Catch ex As Exception
             ' Any field changes still pending on the cursor are discarded. A failure after Update
             ' leaves the saved line, and whatever else was already written, in place.
-            TbOrcamentoServicos.CancelUpdate()
+            If TbOrcamentoServicos.State = 1 AndAlso Not TbOrcamentoServicos.BOF AndAlso Not TbOrcamentoServicos.EOF Then TbOrcamentoServicos.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

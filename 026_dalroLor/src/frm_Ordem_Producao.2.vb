@@ -560,7 +560,7 @@ Partial Public Class frm_Ordem_Producao
 
             ' Discards the pending field changes so the recordset is not left mid-edit for the
             ' next save.
-            TbOrdem_Producao.CancelUpdate()
+            If TbOrdem_Producao.State = 1 AndAlso Not TbOrdem_Producao.BOF AndAlso Not TbOrdem_Producao.EOF Then TbOrdem_Producao.CancelUpdate()
 
             Trata_Erros(ex.Message + vbCrLf + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
 

@@ -382,7 +382,7 @@ Public Class frm_Ordem_Producao_Configuracoes
         Catch ex As Exception
             ' Discards a pending AddNew or edit so the shared recordset is not left mid-update for
             ' the next save.
-            TbConfiguracao_Pedidos.CancelUpdate()
+            If TbConfiguracao_Pedidos.State = 1 AndAlso Not TbConfiguracao_Pedidos.BOF AndAlso Not TbConfiguracao_Pedidos.EOF Then TbConfiguracao_Pedidos.CancelUpdate()
 
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try

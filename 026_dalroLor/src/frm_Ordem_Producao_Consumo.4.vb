@@ -439,7 +439,7 @@ Partial Public Class frm_Ordem_Producao_Consumo
         Catch Ex As Exception
             ' Discards field values assigned to the recordset but not yet written, so the next
             ' save starts from a clean buffer.
-            TbOrdemProducao_Consumo.CancelUpdate()
+            If TbOrdemProducao_Consumo.State = 1 AndAlso Not TbOrdemProducao_Consumo.BOF AndAlso Not TbOrdemProducao_Consumo.EOF Then TbOrdemProducao_Consumo.CancelUpdate()
             Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & _
                              System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try

@@ -412,7 +412,7 @@ Public Class frm_Ordem_Producao_Consumo_Numero_Serie
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
             ' Discards a pending AddNew or edit so the recordset is not left mid-update.
-            TbSerie.CancelUpdate()
+            If TbSerie.State = 1 AndAlso Not TbSerie.BOF AndAlso Not TbSerie.EOF Then TbSerie.CancelUpdate()
             Trata_Erros(ex.Message & Chr(13) & Chr(10) & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
 

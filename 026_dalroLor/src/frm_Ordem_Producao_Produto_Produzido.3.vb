@@ -308,7 +308,7 @@ Partial Public Class frm_Ordem_Producao_Produto_Produzido
 
             ' Discards the pending AddNew or field edits so the recordset is not left mid-update
             ' after a failure.
-            TbOrdemProducao_Produto.CancelUpdate()
+            If TbOrdemProducao_Produto.State = 1 AndAlso Not TbOrdemProducao_Produto.BOF AndAlso Not TbOrdemProducao_Produto.EOF Then TbOrdemProducao_Produto.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine &
                         "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try

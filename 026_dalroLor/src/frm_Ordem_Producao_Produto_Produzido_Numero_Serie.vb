@@ -408,7 +408,7 @@ Public Class frm_Ordem_Producao_Produto_Produzido_Numero_Serie
         Catch ex As Exception
             ' This discards a pending AddNew or field edits so the recordset is not left in edit
             ' mode after an error.
-            TbSerie.CancelUpdate()
+            If TbSerie.State = 1 AndAlso Not TbSerie.BOF AndAlso Not TbSerie.EOF Then TbSerie.CancelUpdate()
 
             Trata_Erros(ex.Message + vbCrLf + "Natureza do Evento: " + System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try

@@ -108,7 +108,7 @@ Partial Public Class frm_Ordem_Producao_Terceiros
         Catch ex As Exception
 
             ' Discards the pending AddNew or edit so the recordset does not stay in edit mode.
-            TbOrdem_Producao.CancelUpdate()
+            If TbOrdem_Producao.State = 1 AndAlso Not TbOrdem_Producao.BOF AndAlso Not TbOrdem_Producao.EOF Then TbOrdem_Producao.CancelUpdate()
 
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name.ToString, Me.Name, Nothing)
 

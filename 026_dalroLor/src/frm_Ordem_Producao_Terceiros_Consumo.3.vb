@@ -98,7 +98,7 @@ Partial Public Class frm_Ordem_Producao_Terceiros_Consumo
         Catch ex As Exception
             ' Pending AddNew or field edits are discarded so the recordset is not left mid-edit
             ' after a failed save.
-            TbOrdemProducao_Consumo.CancelUpdate()
+            If TbOrdemProducao_Consumo.State = 1 AndAlso Not TbOrdemProducao_Consumo.BOF AndAlso Not TbOrdemProducao_Consumo.EOF Then TbOrdemProducao_Consumo.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
 

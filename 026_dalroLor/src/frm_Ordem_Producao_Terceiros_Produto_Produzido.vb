@@ -504,7 +504,7 @@ Public Class frm_Ordem_Producao_Terceiros_Produto_Produzido
             st_Status.Text = "Pronto."
 
         Catch Ex As Exception
-            TbOrdemProducao_Produto.CancelUpdate()
+            If TbOrdemProducao_Produto.State = 1 AndAlso Not TbOrdemProducao_Produto.BOF AndAlso Not TbOrdemProducao_Produto.EOF Then TbOrdemProducao_Produto.CancelUpdate()
             Trata_Erros(Ex.Message & vbNewLine &
                         "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
 

@@ -551,7 +551,7 @@ Partial Public Class frm_Ordem_Servico
         Catch ex As Exception
             ' Drops any pending AddNew or field changes, so the recordset is not left in edit mode
             ' after a failure.
-            TbOrdem_Servico.CancelUpdate()
+            If TbOrdem_Servico.State = 1 AndAlso Not TbOrdem_Servico.BOF AndAlso Not TbOrdem_Servico.EOF Then TbOrdem_Servico.CancelUpdate()
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
 

@@ -167,7 +167,7 @@ Partial Public Class frm_Ordem_Servico_Configuracoes
         Catch ex As Exception
             ' Discards the pending AddNew or edits so the open recordset is not left half-changed
             ' for the next save.
-            TbConfiguracao_Pedidos.CancelUpdate()
+            If TbConfiguracao_Pedidos.State = 1 AndAlso Not TbConfiguracao_Pedidos.BOF AndAlso Not TbConfiguracao_Pedidos.EOF Then TbConfiguracao_Pedidos.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name)
         End Try
     End Sub

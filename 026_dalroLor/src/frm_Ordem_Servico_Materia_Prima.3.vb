@@ -235,7 +235,7 @@ Partial Public Class frm_Ordem_Servico_Materia_Prima
         Catch ex As Exception
             ' Discards the pending AddNew or field edits so the recordset is not left
             ' half-written.
-            TbOrdem_ServicoItens.CancelUpdate()
+            If TbOrdem_ServicoItens.State = 1 AndAlso Not TbOrdem_ServicoItens.BOF AndAlso Not TbOrdem_ServicoItens.EOF Then TbOrdem_ServicoItens.CancelUpdate()
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -304,7 +304,7 @@ Public Class frm_Ordem_Servico_Numero_Serie
         Catch ex As Exception
             ' Discards a pending AddNew or edit so the recordset does not stay in edit mode after
             ' a failed save.
-            TbSerie.CancelUpdate()
+            If TbSerie.State = 1 AndAlso Not TbSerie.BOF AndAlso Not TbSerie.EOF Then TbSerie.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -460,7 +460,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
         Catch ex As EstoqueExcessao
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, My.Application.Info.Title)
         Catch ex As Exception
-            TbOrdem_ServicoItens.CancelUpdate()
+            If TbOrdem_ServicoItens.State = 1 AndAlso Not TbOrdem_ServicoItens.BOF AndAlso Not TbOrdem_ServicoItens.EOF Then TbOrdem_ServicoItens.CancelUpdate()
             Procedures.Trata_Erros(ex.Message & Chr(13) & Chr(10) & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

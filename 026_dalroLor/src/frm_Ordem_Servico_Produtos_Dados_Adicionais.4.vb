@@ -1078,7 +1078,7 @@ Partial Public Class frm_Ordem_Servico_Produtos_Dados_Adicionais
 
             ' Discards the buffered field edits so the recordset is not left mid-edit holding the
             ' lock. After a failure the form stays open with the user's entries intact.
-            Tb_DadosAdicionais.CancelUpdate()
+            If Tb_DadosAdicionais.State = 1 AndAlso Not Tb_DadosAdicionais.BOF AndAlso Not Tb_DadosAdicionais.EOF Then Tb_DadosAdicionais.CancelUpdate()
 
             ' The logged message carries the method name, so errors from this save can be told
             ' apart in the log.

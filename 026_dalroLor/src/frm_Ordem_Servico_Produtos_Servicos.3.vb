@@ -317,7 +317,7 @@ Partial Public Class frm_Ordem_Servico_Produtos_Servicos
         Catch ex As Exception
             ' Discards a pending AddNew or field edits so the shared recordset is not left
             ' mid-update.
-            TbOrdem_ServicoItens.CancelUpdate()
+            If TbOrdem_ServicoItens.State = 1 AndAlso Not TbOrdem_ServicoItens.BOF AndAlso Not TbOrdem_ServicoItens.EOF Then TbOrdem_ServicoItens.CancelUpdate()
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & MethodInfo.GetCurrentMethod.Name, Name, Nothing)
         End Try
 

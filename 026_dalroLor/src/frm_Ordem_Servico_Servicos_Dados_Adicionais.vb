@@ -440,7 +440,7 @@ Public Class frm_Ordem_Servico_Servicos_Dados_Adicionais
         Catch Excp As Exception
             ' This discards field values assigned before the failure, so the recordset is not left
             ' with a pending edit.
-            Tb_DadosAdicionais.CancelUpdate()
+            If Tb_DadosAdicionais.State = 1 AndAlso Not Tb_DadosAdicionais.BOF AndAlso Not Tb_DadosAdicionais.EOF Then Tb_DadosAdicionais.CancelUpdate()
             Call Trata_Erros(Excp.Message & vbNewLine & _
                              "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 

@@ -442,7 +442,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
 
         Catch ex As Exception
             ' This discards the pending AddNew or edit so the recordset is not left mid-change.
-            TbOrdem_Servico.CancelUpdate()
+            If TbOrdem_Servico.State = 1 AndAlso Not TbOrdem_Servico.BOF AndAlso Not TbOrdem_Servico.EOF Then TbOrdem_Servico.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -410,7 +410,7 @@ Cancela_Cadastro:
 
         Catch Exc As Exception
             ' Discards pending field values so the recordset is not left mid-edit after a failure.
-            TbOrigem.CancelUpdate()
+            If TbOrigem.State = 1 AndAlso Not TbOrigem.BOF AndAlso Not TbOrigem.EOF Then TbOrigem.CancelUpdate()
             Procedures.Trata_Erros(Exc.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -323,7 +323,7 @@ Sair_da_Rotina:
         Catch ex As Exception
             ' Discards the pending AddNew or edits so a failed save does not leave a half-filled
             ' row for the next Update.
-            TbOrigem.CancelUpdate()
+            If TbOrigem.State = 1 AndAlso Not TbOrigem.BOF AndAlso Not TbOrigem.EOF Then TbOrigem.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

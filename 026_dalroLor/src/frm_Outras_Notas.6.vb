@@ -491,7 +491,7 @@ Partial Public Class frm_Outras_Notas
             ' already run stay in the database, because none of this save is wrapped in a
             ' transaction: the X_IMPRIMIU_ROMANEIO reset, the header Update, the link inserts
             ' and the item resets.
-            TbNotaEmitida.CancelUpdate()
+            If TbNotaEmitida.State = 1 AndAlso Not TbNotaEmitida.BOF AndAlso Not TbNotaEmitida.EOF Then TbNotaEmitida.CancelUpdate()
             ' Quick-return handling runs before the generic error handler.
             TrataErroDevolucaoRapida(Ex)
             Call Procedures.Trata_Erros(Ex.Message + vbCrLf + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Ex)

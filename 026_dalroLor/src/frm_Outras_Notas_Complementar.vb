@@ -349,7 +349,7 @@ Public Class frm_Outras_Notas_Complementar
         Catch Exc As Exception
             ' CancelUpdate discards the pending AddNew or field edits, so a failed save leaves
             ' nothing buffered for the next Update.
-            TbNFEntradaParcelas.CancelUpdate()
+            If TbNFEntradaParcelas.State = 1 AndAlso Not TbNFEntradaParcelas.BOF AndAlso Not TbNFEntradaParcelas.EOF Then TbNFEntradaParcelas.CancelUpdate()
             Trata_Erros(Exc.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
     End Sub

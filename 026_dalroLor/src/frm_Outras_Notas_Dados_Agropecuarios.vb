@@ -277,7 +277,7 @@ Public Class frm_Outras_Notas_Dados_Agropecuarios
             Call Localizar()
 
         Catch ex As Exception
-            TabelaDadosAgropecuarios.CancelUpdate()
+            If TabelaDadosAgropecuarios.State = 1 AndAlso Not TabelaDadosAgropecuarios.BOF AndAlso Not TabelaDadosAgropecuarios.EOF Then TabelaDadosAgropecuarios.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -514,7 +514,7 @@ Public Class frm_Outras_Notas_Exportacao
         Catch ex As Exception
             ' Discards a pending AddNew or edit so the recordset is not left in edit mode after a
             ' failed save.
-            TbSolicitacaoItens.CancelUpdate()
+            If TbSolicitacaoItens.State = 1 AndAlso Not TbSolicitacaoItens.BOF AndAlso Not TbSolicitacaoItens.EOF Then TbSolicitacaoItens.CancelUpdate()
 
             Procedures.Trata_Erros(ex.Message & vbCrLf & _
                                    "Natureza do Evento: " & _

@@ -365,7 +365,7 @@ Public Class frm_Outras_Notas_Informacao_Importacao
         Catch ex As Exception
             ' Discards the pending AddNew or edit so the recordset does not stay in edit mode
             ' after a failed save.
-            TbSolicitacaoItens.CancelUpdate()
+            If TbSolicitacaoItens.State = 1 AndAlso Not TbSolicitacaoItens.BOF AndAlso Not TbSolicitacaoItens.EOF Then TbSolicitacaoItens.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -597,7 +597,7 @@ Partial Public Class frm_Outras_Notas_Itens
         Catch ex As Exception
             ' On any error the pending changes to the row are discarded before the error is
             ' reported.
-            TbNotaEmitidaItens.CancelUpdate()
+            If TbNotaEmitidaItens.State = 1 AndAlso Not TbNotaEmitidaItens.BOF AndAlso Not TbNotaEmitidaItens.EOF Then TbNotaEmitidaItens.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
     End Sub

@@ -468,7 +468,7 @@ Public Class frm_Outras_Notas_Itens_Dados_Adicionais
         Catch Ex As Exception
             ' Drops the field changes still pending on the recordset so it does not stay in edit
             ' state after a failed Update.
-            Tb_DadosAdicionais.CancelUpdate()
+            If Tb_DadosAdicionais.State = 1 AndAlso Not Tb_DadosAdicionais.BOF AndAlso Not Tb_DadosAdicionais.EOF Then Tb_DadosAdicionais.CancelUpdate()
 
             Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name,
                              Me.Name, Nothing)

@@ -305,7 +305,7 @@ Public Class frm_Outras_Notas_Itens_Exportacao_Draw
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
             ' Discards the pending AddNew or edits so the recordset is not left mid-update.
-            TbImportacao.CancelUpdate()
+            If TbImportacao.State = 1 AndAlso Not TbImportacao.BOF AndAlso Not TbImportacao.EOF Then TbImportacao.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & _
                              "Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try

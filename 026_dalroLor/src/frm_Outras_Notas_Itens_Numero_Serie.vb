@@ -460,7 +460,7 @@ Public Class frm_Outras_Notas_Itens_Numero_Serie
 
         Catch Exp As Exception
             ' Discards a pending AddNew or edit, so the next save does not carry the failed row.
-            TbSerie.CancelUpdate()
+            If TbSerie.State = 1 AndAlso Not TbSerie.BOF AndAlso Not TbSerie.EOF Then TbSerie.CancelUpdate()
 
             Call Trata_Erros(Exp.Message + vbNewLine + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try

@@ -421,7 +421,7 @@ Public Class frm_Outras_Notas_NF_Produtor_Rerenciado
         Catch Ex As Exception
             ' Discards the pending AddNew or field changes. The recordset is reused by later
             ' saves, so a failed save must not leave a half-filled row in it.
-            TbSolicitacaoItens.CancelUpdate()
+            If TbSolicitacaoItens.State = 1 AndAlso Not TbSolicitacaoItens.BOF AndAlso Not TbSolicitacaoItens.EOF Then TbSolicitacaoItens.CancelUpdate()
             Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

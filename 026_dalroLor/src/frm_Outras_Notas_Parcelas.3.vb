@@ -137,7 +137,7 @@ Partial Public Class frm_Outras_Notas_Parcelas
             st_Status.Text = Mensagem_Padrao
 
         Catch EX As Exception
-            TbNotaEmitidaParcelas.CancelUpdate()
+            If TbNotaEmitidaParcelas.State = 1 AndAlso Not TbNotaEmitidaParcelas.BOF AndAlso Not TbNotaEmitidaParcelas.EOF Then TbNotaEmitidaParcelas.CancelUpdate()
             Trata_Erros(EX.Message & " - " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name)
         End Try
 

@@ -209,7 +209,7 @@ Partial Public Class frm_Outras_Notas_Servicos
             Me.st_Status.Text = "Pronto."
 
         Catch Ex As Exception
-            TbNotaEmitidaServicos.CancelUpdate()
+            If TbNotaEmitidaServicos.State = 1 AndAlso Not TbNotaEmitidaServicos.BOF AndAlso Not TbNotaEmitidaServicos.EOF Then TbNotaEmitidaServicos.CancelUpdate()
             Call Trata_Erros(Ex.Message & vbNewLine &
                "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try

@@ -192,7 +192,7 @@ Partial Public Class frm_PDV_Configuracoes
         Catch ex As Exception
 
             ' Discards pending field edits so the recordset is not left in edit mode.
-            TbConfiguracao_Compra.CancelUpdate()
+            If TbConfiguracao_Compra.State = 1 AndAlso Not TbConfiguracao_Compra.BOF AndAlso Not TbConfiguracao_Compra.EOF Then TbConfiguracao_Compra.CancelUpdate()
 
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
 

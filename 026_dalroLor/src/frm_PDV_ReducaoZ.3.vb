@@ -172,7 +172,7 @@ Partial Public Class frm_PDV_ReducaoZ
         Catch ex As Exception
             ' Discards the pending field values so the shared recordset is not left in the middle
             ' of an edit when the next save reuses it.
-            TbRecibo.CancelUpdate()
+            If TbRecibo.State = 1 AndAlso Not TbRecibo.BOF AndAlso Not TbRecibo.EOF Then TbRecibo.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " + MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

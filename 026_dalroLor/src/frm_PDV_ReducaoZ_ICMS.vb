@@ -333,7 +333,7 @@ Public Class frm_PDV_ReducaoZ_ICMS
         Catch Ex As Exception
             ' Discards a pending AddNew or edit so the recordset is not left in edit mode for the
             ' next save.
-            TbSolicitacaoItens.CancelUpdate()
+            If TbSolicitacaoItens.State = 1 AndAlso Not TbSolicitacaoItens.BOF AndAlso Not TbSolicitacaoItens.EOF Then TbSolicitacaoItens.CancelUpdate()
             Trata_Erros((Ex.Message & (vbCrLf & ("Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name))), Me.Name, Nothing)
         Finally
         End Try

@@ -370,7 +370,7 @@ Public Class frm_PDV_ReducaoZ_ISSQN
         Catch excecao As Exception
             ' Discards a pending AddNew or edit so the recordset is not left mid-edit for the next
             ' save.
-            TbSolicitacaoItens.CancelUpdate()
+            If TbSolicitacaoItens.State = 1 AndAlso Not TbSolicitacaoItens.BOF AndAlso Not TbSolicitacaoItens.EOF Then TbSolicitacaoItens.CancelUpdate()
             Trata_Erros(excecao.Message + vbCrLf + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
 

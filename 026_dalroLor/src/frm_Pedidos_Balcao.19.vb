@@ -782,7 +782,7 @@ Partial Public Class frm_Pedidos_Balcao
 
             ' Pending field changes are discarded so the shared recordset is not left mid-edit for
             ' the next attempt.
-            TbOrcamentosItens.CancelUpdate()
+            If TbOrcamentosItens.State = 1 AndAlso Not TbOrcamentosItens.BOF AndAlso Not TbOrcamentosItens.EOF Then TbOrcamentosItens.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
 
         End Try

@@ -463,7 +463,7 @@ Partial Public Class frm_Pedidos_Balcao
             ' CancelUpdate discards only field edits not yet sent by Update. The steps are not in
             ' a transaction, so a failure after Update leaves the header saved and the later
             ' refreshes undone.
-            TbOrcamentos.CancelUpdate()
+            If TbOrcamentos.State = 1 AndAlso Not TbOrcamentos.BOF AndAlso Not TbOrcamentos.EOF Then TbOrcamentos.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, Me.Name)
         End Try
     End Sub

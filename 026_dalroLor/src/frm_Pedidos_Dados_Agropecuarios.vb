@@ -237,7 +237,7 @@ Public Class frm_Pedidos_Dados_Agropecuarios
             Call Localizar()
 
         Catch Ex As Exception
-            TabelaDadosAgropecuarios.CancelUpdate()
+            If TabelaDadosAgropecuarios.State = 1 AndAlso Not TabelaDadosAgropecuarios.BOF AndAlso Not TabelaDadosAgropecuarios.EOF Then TabelaDadosAgropecuarios.CancelUpdate()
             Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -875,7 +875,7 @@ Partial Public Class frm_Pedidos_Itens
             End If
 
         Catch ex As Exception
-            TbOrcamentosItens.CancelUpdate()
+            If TbOrcamentosItens.State = 1 AndAlso Not TbOrcamentosItens.BOF AndAlso Not TbOrcamentosItens.EOF Then TbOrcamentosItens.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -358,7 +358,7 @@ Partial Public Class frm_Pedidos_Itens_Comissao
             st_Status.Text = "Pronto."
 
         Catch ex As Exception
-            TbComissaoItens.CancelUpdate()
+            If TbComissaoItens.State = 1 AndAlso Not TbComissaoItens.BOF AndAlso Not TbComissaoItens.EOF Then TbComissaoItens.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod.Name, Me.Name)
         End Try
     End Sub

@@ -393,7 +393,7 @@ Public Class frm_Pedidos_Itens_Dados_Adicionais
         Catch EX As Exception
             ' This discards field values already assigned, so the recordset is not left in the
             ' middle of an edit after a failure.
-            Tb_DadosAdicionais.CancelUpdate()
+            If Tb_DadosAdicionais.State = 1 AndAlso Not Tb_DadosAdicionais.BOF AndAlso Not Tb_DadosAdicionais.EOF Then Tb_DadosAdicionais.CancelUpdate()
             Trata_Erros(EX.Message & vbNewLine & _
                         "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try

@@ -260,7 +260,7 @@ Public Class frm_Pedidos_Itens_Informacoes_Tecnicas
             Call Localizar()
             st_Status.Text = "Pronto."
         Catch Exc As Exception
-            TbInformacoes.CancelUpdate()
+            If TbInformacoes.State = 1 AndAlso Not TbInformacoes.BOF AndAlso Not TbInformacoes.EOF Then TbInformacoes.CancelUpdate()
             Call Trata_Erros(Exc.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name)
         End Try
     End Sub

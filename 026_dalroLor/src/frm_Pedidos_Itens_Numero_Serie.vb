@@ -502,7 +502,7 @@ Public Class frm_Pedidos_Itens_Numero_Serie
         Catch ex As Exception
             ' Discards a pending AddNew or a half-written edit after any failure, such as CDbl on
             ' a non-numeric quantity. The next save then does not inherit those field values.
-            TbSerie.CancelUpdate()
+            If TbSerie.State = 1 AndAlso Not TbSerie.BOF AndAlso Not TbSerie.EOF Then TbSerie.CancelUpdate()
             Trata_Erros(ex.Message & ControlChars.NewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
 

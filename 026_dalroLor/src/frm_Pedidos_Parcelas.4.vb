@@ -181,7 +181,7 @@ Partial Public Class frm_Pedidos_Parcelas
 
         Catch ex As Exception
             ' Drops the pending edits so the recordset is not left mid-update after an error.
-            TbPedidosParcelas.CancelUpdate()
+            If TbPedidosParcelas.State = 1 AndAlso Not TbPedidosParcelas.BOF AndAlso Not TbPedidosParcelas.EOF Then TbPedidosParcelas.CancelUpdate()
             Trata_Erros(ex.Message & Chr(13) & Chr(13) & "Procedure: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
 

@@ -406,7 +406,7 @@ Partial Public Class frm_Pedidos_Rapido
 
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
-            TbPedidos.CancelUpdate()
+            If TbPedidos.State = 1 AndAlso Not TbPedidos.BOF AndAlso Not TbPedidos.EOF Then TbPedidos.CancelUpdate()
             Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
 

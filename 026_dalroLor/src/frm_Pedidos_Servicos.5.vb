@@ -268,7 +268,7 @@ Partial Public Class frm_Pedidos_Servicos
             End With
 
         Catch ex As Exception
-            TbNotaFaturamentoServicos.CancelUpdate()
+            If TbNotaFaturamentoServicos.State = 1 AndAlso Not TbNotaFaturamentoServicos.BOF AndAlso Not TbNotaFaturamentoServicos.EOF Then TbNotaFaturamentoServicos.CancelUpdate()
             Trata_Erros(
                 ex.Message & vbNewLine &
                 "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, MyBase.Name, Nothing)

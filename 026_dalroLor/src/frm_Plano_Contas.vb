@@ -375,7 +375,7 @@ Public Class frm_Plano_Contas
         Catch ex As System.Exception
             ' Discards a pending AddNew or field edits so the open recordset is not left in edit
             ' mode after a failed save.
-            TbPlanoContas.CancelUpdate()
+            If TbPlanoContas.State = 1 AndAlso Not TbPlanoContas.BOF AndAlso Not TbPlanoContas.EOF Then TbPlanoContas.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name)
         End Try
     End Sub

@@ -473,7 +473,7 @@ Public Class frm_Plano_Contas_Configuracao
         Catch Ex As Exception
             ' Discards the pending AddNew or edit. This keeps a failed save from leaving the
             ' recordset in edit mode, where it would be written by the next Update.
-            TbConfiguracao.CancelUpdate()
+            If TbConfiguracao.State = 1 AndAlso Not TbConfiguracao.BOF AndAlso Not TbConfiguracao.EOF Then TbConfiguracao.CancelUpdate()
             Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

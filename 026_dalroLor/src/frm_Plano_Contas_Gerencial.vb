@@ -439,7 +439,7 @@ Public Class frm_Plano_Contas_Gerencial
         Catch Ex As Exception
             ' Discards a pending AddNew or field edits, so the recordset does not stay in edit
             ' mode after a failed save.
-            TbPlanoContas.CancelUpdate()
+            If TbPlanoContas.State = 1 AndAlso Not TbPlanoContas.BOF AndAlso Not TbPlanoContas.EOF Then TbPlanoContas.CancelUpdate()
             Call Trata_Erros(Ex.Message & vbNewLine &
                              "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try

@@ -396,7 +396,7 @@ Public Class frm_Prazo_Entrega
 
       ' Drops a pending AddNew or field edits so the open recordset is not left half updated after
       ' a failure.
-      TbPrazo_Entrega.CancelUpdate()
+      If TbPrazo_Entrega.State = 1 AndAlso Not TbPrazo_Entrega.BOF AndAlso Not TbPrazo_Entrega.EOF Then TbPrazo_Entrega.CancelUpdate()
       Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
     End Try
 

@@ -582,7 +582,7 @@ Public Class frm_PreVenda_Configuracoes
 
             ' Discards pending field assignments, so the recordset is not left halfway through
             ' AddNew or an edit when validation or Update fails.
-            TbConfiguracao_PreVenda.CancelUpdate()
+            If TbConfiguracao_PreVenda.State = 1 AndAlso Not TbConfiguracao_PreVenda.BOF AndAlso Not TbConfiguracao_PreVenda.EOF Then TbConfiguracao_PreVenda.CancelUpdate()
             Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
 
         End Try

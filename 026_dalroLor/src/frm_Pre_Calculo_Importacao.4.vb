@@ -221,7 +221,7 @@ Partial Public Class frm_Pre_Calculo_Importacao
         Catch Ex As Exception
             ' Discards a pending AddNew or field edits, so the recordset is not left mid-edit for
             ' the next save.
-            TbPreCalculo.CancelUpdate()
+            If TbPreCalculo.State = 1 AndAlso Not TbPreCalculo.BOF AndAlso Not TbPreCalculo.EOF Then TbPreCalculo.CancelUpdate()
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
 

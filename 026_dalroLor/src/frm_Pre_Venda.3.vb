@@ -212,7 +212,7 @@ Partial Public Class frm_Pre_Venda
 
         Catch Ex As Exception
             ' Any pending AddNew or edit is discarded, so a failed save writes nothing.
-            TbNFEntrada.CancelUpdate()
+            If TbNFEntrada.State = 1 AndAlso Not TbNFEntrada.BOF AndAlso Not TbNFEntrada.EOF Then TbNFEntrada.CancelUpdate()
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

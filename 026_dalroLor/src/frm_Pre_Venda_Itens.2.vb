@@ -385,7 +385,7 @@ Partial Public Class frm_Pre_Venda_Itens
             st_Status.Text = "Pronto."
 
         Catch ex As Exception
-            TbPre_VendaItens.CancelUpdate()
+            If TbPre_VendaItens.State = 1 AndAlso Not TbPre_VendaItens.BOF AndAlso Not TbPre_VendaItens.EOF Then TbPre_VendaItens.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

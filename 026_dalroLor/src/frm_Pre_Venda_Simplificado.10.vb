@@ -463,7 +463,7 @@ Partial Public Class frm_Pre_Venda_Simplificado
         Catch Exc As Exception
             ' Discards a pending AddNew or field edits so TbItens is not left in edit mode after
             ' an error.
-            TbItens.CancelUpdate()
+            If TbItens.State = 1 AndAlso Not TbItens.BOF AndAlso Not TbItens.EOF Then TbItens.CancelUpdate()
             Trata_Erros(Exc.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
 

@@ -350,7 +350,7 @@ Partial Public Class frm_Pre_Venda_Simplificado
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
             ' Discards field values set on the recordset but not yet written.
-            TbCabecalho.CancelUpdate()
+            If TbCabecalho.State = 1 AndAlso Not TbCabecalho.BOF AndAlso Not TbCabecalho.EOF Then TbCabecalho.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name)
         End Try
 

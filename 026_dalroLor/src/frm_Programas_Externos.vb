@@ -278,7 +278,7 @@ Public Class frm_Programas_Externos
         Catch ex As System.Exception
             ' Discards a pending AddNew or field edit so that a failed save does not leave the
             ' recordset in edit mode for the next Gravar.
-            TbFormularios.CancelUpdate()
+            If TbFormularios.State = 1 AndAlso Not TbFormularios.BOF AndAlso Not TbFormularios.EOF Then TbFormularios.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
     End Sub

@@ -243,7 +243,7 @@ Partial Public Class frm_Receita_Realizar
 
         Catch ex As Exception
             ' Discards pending field changes so the recordset is not left mid-edit.
-            TbReceita.CancelUpdate()
+            If TbReceita.State = 1 AndAlso Not TbReceita.BOF AndAlso Not TbReceita.EOF Then TbReceita.CancelUpdate()
             Call Trata_Erros($"{ex.Message}{vbNewLine}Natureza do Evento {System.Reflection.MethodBase.GetCurrentMethod().Name}", Name)
         End Try
 

@@ -243,7 +243,7 @@ Partial Public Class frm_Receituarios
 
             ' This discards a pending AddNew or edit so the recordset is not left mid-update for
             ' the next save.
-            TbReceituario.CancelUpdate()
+            If TbReceituario.State = 1 AndAlso Not TbReceituario.BOF AndAlso Not TbReceituario.EOF Then TbReceituario.CancelUpdate()
 
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento:   " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
 

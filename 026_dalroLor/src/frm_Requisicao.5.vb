@@ -320,7 +320,7 @@ Partial Public Class frm_Requisicao
         Catch ex As Exception
             ' Discards the pending field edits so the recordset is not left mid-edit for the next
             ' attempt.
-            TbRequisicao.CancelUpdate()
+            If TbRequisicao.State = 1 AndAlso Not TbRequisicao.BOF AndAlso Not TbRequisicao.EOF Then TbRequisicao.CancelUpdate()
 
             ' The message carries the method name so the log shows where the failure came from.
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)

@@ -192,7 +192,7 @@ Partial Public Class frm_Requisicao_Configuracoes
         Catch ex As Exception
             ' Discards the half-written row so a failed save leaves no pending edit on the
             ' recordset.
-            TbConfiguracao_Pedidos.CancelUpdate()
+            If TbConfiguracao_Pedidos.State = 1 AndAlso Not TbConfiguracao_Pedidos.BOF AndAlso Not TbConfiguracao_Pedidos.EOF Then TbConfiguracao_Pedidos.CancelUpdate()
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

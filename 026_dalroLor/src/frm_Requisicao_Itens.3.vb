@@ -326,7 +326,7 @@ Partial Public Class frm_Requisicao_Itens
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, My.Application.Info.Title)
         Catch ex As Exception
             ' Discards pending changes on the recordset before reporting the error.
-            TbRequisicaoItens.CancelUpdate()
+            If TbRequisicaoItens.State = 1 AndAlso Not TbRequisicaoItens.BOF AndAlso Not TbRequisicaoItens.EOF Then TbRequisicaoItens.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -363,7 +363,7 @@ Public Class frm_Requisicao_Itens_Numero_Serie
             frm_Principal.st_Status.Text = "Pronto."
 
         Catch Info_Erro As Exception
-            Me.TbSerie.CancelUpdate()
+            If Me.TbSerie.State = 1 AndAlso Not Me.TbSerie.BOF AndAlso Not Me.TbSerie.EOF Then Me.TbSerie.CancelUpdate()
             Call Trata_Erros(Info_Erro.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
     End Sub
@@ -461,7 +461,7 @@ Public Class frm_Requisicao_Itens_Numero_Serie
             frm_Principal.st_Status.Text = "Pronto."
 
         Catch Info_Erro As Exception
-            Me.TbSerie.CancelUpdate()
+            If Me.TbSerie.State = 1 AndAlso Not Me.TbSerie.BOF AndAlso Not Me.TbSerie.EOF Then Me.TbSerie.CancelUpdate()
             Call Trata_Erros(Info_Erro.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
     End Sub

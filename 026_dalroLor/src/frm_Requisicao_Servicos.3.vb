@@ -232,7 +232,7 @@ Partial Public Class frm_Requisicao_Servicos
         Catch ex As Exception
             ' Discards a pending AddNew or edit so the recordset is not left in edit mode after a
             ' failure.
-            TbRequisicaoServicos.CancelUpdate()
+            If TbRequisicaoServicos.State = 1 AndAlso Not TbRequisicaoServicos.BOF AndAlso Not TbRequisicaoServicos.EOF Then TbRequisicaoServicos.CancelUpdate()
             Procedures.Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

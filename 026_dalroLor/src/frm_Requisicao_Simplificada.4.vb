@@ -403,7 +403,7 @@ Partial Public Class frm_Requisicao_Simplificada
         Catch ex As Exception
             ' Pending field changes are discarded so a failed save does not leave a half-edited
             ' row in the open recordset.
-            TbRequisicao.CancelUpdate()
+            If TbRequisicao.State = 1 AndAlso Not TbRequisicao.BOF AndAlso Not TbRequisicao.EOF Then TbRequisicao.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name)
         End Try
     End Sub

@@ -226,7 +226,7 @@ Partial Public Class frm_Requisicao_Simplificada
             If txt_Produto.Enabled Then txt_Produto.Focus()
             frm_Principal.st_Status.Text = "Pronto."
         Catch Ex As Exception
-            TbRequisicaoItens.CancelUpdate()
+            If TbRequisicaoItens.State = 1 AndAlso Not TbRequisicaoItens.BOF AndAlso Not TbRequisicaoItens.EOF Then TbRequisicaoItens.CancelUpdate()
             Call Trata_Erros(Ex.Message & vbCrLf & "Natureza do Evento: " & MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -436,7 +436,7 @@ Public Class frm_Rotas
         Catch ex As Exception
             ' Drops pending field changes so the recordset is not left mid-edit after a failed
             ' save.
-            TbRota.CancelUpdate()
+            If TbRota.State = 1 AndAlso Not TbRota.BOF AndAlso Not TbRota.EOF Then TbRota.CancelUpdate()
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
 

@@ -421,7 +421,7 @@ Sair:       Me.st_Status.Text = "Pronto."
 
         Catch Ex As Exception
             ' Discards pending field edits or AddNew so the recordset is not left mid-edit.
-            TbRotas_Cidades.CancelUpdate()
+            If TbRotas_Cidades.State = 1 AndAlso Not TbRotas_Cidades.BOF AndAlso Not TbRotas_Cidades.EOF Then TbRotas_Cidades.CancelUpdate()
             Procedures.Trata_Erros(Ex.Message + vbCrLf + "Natureza do Evento: " + System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
 

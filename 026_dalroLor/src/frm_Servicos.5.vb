@@ -523,7 +523,7 @@ Partial Public Class frm_Servicos
             frm_Principal.st_Status.Text = "Pronto."
 
         Catch Ex As Exception
-            TbServicos.CancelUpdate()
+            If TbServicos.State = 1 AndAlso Not TbServicos.BOF AndAlso Not TbServicos.EOF Then TbServicos.CancelUpdate()
             ' The error is reported here and not rethrown, so the caller does not learn that the
             ' save failed.
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)

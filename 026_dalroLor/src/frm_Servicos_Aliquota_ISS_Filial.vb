@@ -345,7 +345,7 @@ Public Class frm_Servicos_Aliquota_ISS_Filial
         Catch ex As Exception
             ' Drops a pending AddNew or edit so the recordset is not left in edit mode for the
             ' next save.
-            TbServicos_ISS.CancelUpdate()
+            If TbServicos_ISS.State = 1 AndAlso Not TbServicos_ISS.BOF AndAlso Not TbServicos_ISS.EOF Then TbServicos_ISS.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Name)
         End Try
     End Sub

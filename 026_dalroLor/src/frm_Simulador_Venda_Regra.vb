@@ -334,7 +334,7 @@ Public Class frm_Simulador_Venda_Regra
         Catch ex As Exception
             ' Discards the pending AddNew or edit so the recordset is not left in edit mode for
             ' the next attempt.
-            TbRegraSimulador.CancelUpdate()
+            If TbRegraSimulador.State = 1 AndAlso Not TbRegraSimulador.BOF AndAlso Not TbRegraSimulador.EOF Then TbRegraSimulador.CancelUpdate()
 
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try

@@ -327,7 +327,7 @@ Public Class frm_Status_Evento
         Catch ex As Exception
             ' This discards a pending AddNew or field edits, so the recordset is not left
             ' mid-update for the next save attempt.
-            TbStatus.CancelUpdate()
+            If TbStatus.State = 1 AndAlso Not TbStatus.BOF AndAlso Not TbStatus.EOF Then TbStatus.CancelUpdate()
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

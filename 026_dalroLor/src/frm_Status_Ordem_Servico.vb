@@ -361,7 +361,7 @@ Public Class frm_Status_Ordem_Servico
         Catch Ex As Exception
             ' Discards the pending AddNew or edit so the recordset is not left in edit mode after
             ' a failed save.
-            TbStatusOS.CancelUpdate()
+            If TbStatusOS.State = 1 AndAlso Not TbStatusOS.BOF AndAlso Not TbStatusOS.EOF Then TbStatusOS.CancelUpdate()
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod.Name, Name, Nothing)
         End Try
     End Sub

@@ -388,7 +388,7 @@ Public Class frm_SubDepartamentos
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
             ' Discards any pending AddNew or field edits so a later save does not carry them.
-            TbDepartamentos.CancelUpdate()
+            If TbDepartamentos.State = 1 AndAlso Not TbDepartamentos.BOF AndAlso Not TbDepartamentos.EOF Then TbDepartamentos.CancelUpdate()
             Dim Mensagem As String = ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name
             Trata_Erros(Mensagem, Me.Name, Nothing)
         End Try

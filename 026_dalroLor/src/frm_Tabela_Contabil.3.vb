@@ -392,7 +392,7 @@ Partial Public Class frm_Tabela_Contabil
         Catch ex As Exception
             ' Drops a pending AddNew or edit, so a failed save leaves nothing half-filled in the
             ' recordset.
-            TbTabela.CancelUpdate()
+            If TbTabela.State = 1 AndAlso Not TbTabela.BOF AndAlso Not TbTabela.EOF Then TbTabela.CancelUpdate()
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -395,7 +395,7 @@ Public Class frm_Tabela_Frete_PedidoWeb
         Catch e_erro_processar As Exception
             ' Discards a pending AddNew or field changes so the recordset is not left in the
             ' middle of an edit after an error.
-            TbGrupo.CancelUpdate()
+            If TbGrupo.State = 1 AndAlso Not TbGrupo.BOF AndAlso Not TbGrupo.EOF Then TbGrupo.CancelUpdate()
             Call Trata_Erros(e_erro_processar.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

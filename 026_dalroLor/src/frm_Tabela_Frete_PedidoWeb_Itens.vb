@@ -317,7 +317,7 @@ Public Class frm_Tabela_Frete_PedidoWeb_Itens
         Catch ex As Exception
             ' Discards a pending AddNew or field edit so the recordset is not left in edit mode
             ' after a failure.
-            TbEntidades_Dependentes.CancelUpdate()
+            If TbEntidades_Dependentes.State = 1 AndAlso Not TbEntidades_Dependentes.BOF AndAlso Not TbEntidades_Dependentes.EOF Then TbEntidades_Dependentes.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

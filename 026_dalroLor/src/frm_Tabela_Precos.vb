@@ -499,7 +499,7 @@ Public Class frm_Tabela_Precos
 
             ' CancelUpdate drops the pending AddNew or field changes so the recordset is not left
             ' in edit mode.
-            TbTabela.CancelUpdate()
+            If TbTabela.State = 1 AndAlso Not TbTabela.BOF AndAlso Not TbTabela.EOF Then TbTabela.CancelUpdate()
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
         End Try
     End Sub

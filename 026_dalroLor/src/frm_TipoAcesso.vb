@@ -322,7 +322,7 @@ Public Class frm_TipoAcesso
 
     Catch ex As Exception
       ' This discards a pending AddNew or field edits so the recordset is not left mid-update.
-      TbTipoAcesso.CancelUpdate()
+      If TbTipoAcesso.State = 1 AndAlso Not TbTipoAcesso.BOF AndAlso Not TbTipoAcesso.EOF Then TbTipoAcesso.CancelUpdate()
       Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
     End Try
   End Sub

@@ -430,7 +430,7 @@ Fim:
         Catch Ex As Exception
             ' Drops the pending AddNew or field edits so the recordset is not left in edit mode
             ' for the next save.
-            TbMarca.CancelUpdate()
+            If TbMarca.State = 1 AndAlso Not TbMarca.BOF AndAlso Not TbMarca.EOF Then TbMarca.CancelUpdate()
             Call Trata_Erros(Ex.Message & vbNewLine & _
                              "Natureza do Evento: " & _
                              System.Reflection.MethodInfo.GetCurrentMethod.Name, Name, Nothing)

@@ -411,7 +411,7 @@ Public Class frm_Tipo_Atendimento_Servicos_Autorizados
         Catch ex As Exception
             ' Discards a pending AddNew or field edits so the recordset is not left mid-update for
             ' the next save.
-            TbServicos_Autorizados.CancelUpdate()
+            If TbServicos_Autorizados.State = 1 AndAlso Not TbServicos_Autorizados.BOF AndAlso Not TbServicos_Autorizados.EOF Then TbServicos_Autorizados.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine &
                              "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Name, Nothing)
         End Try

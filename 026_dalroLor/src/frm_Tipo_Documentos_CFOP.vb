@@ -289,7 +289,7 @@ Public Class frm_Tipo_Documentos_CFOP
             st_Status.Text = "Pronto."
 
         Catch ex As Exception
-            TbCFOP_Tipo_Documento_Dependentes.CancelUpdate()
+            If TbCFOP_Tipo_Documento_Dependentes.State = 1 AndAlso Not TbCFOP_Tipo_Documento_Dependentes.BOF AndAlso Not TbCFOP_Tipo_Documento_Dependentes.EOF Then TbCFOP_Tipo_Documento_Dependentes.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

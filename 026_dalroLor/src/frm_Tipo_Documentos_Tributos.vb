@@ -221,7 +221,7 @@ Partial Public Class frm_Tipo_Documentos
 
             ' Discards the field changes still pending on the recordset, so a failed save does not
             ' leave them for the next attempt.
-            TbTipoDoc.CancelUpdate()
+            If TbTipoDoc.State = 1 AndAlso Not TbTipoDoc.BOF AndAlso Not TbTipoDoc.EOF Then TbTipoDoc.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine &
                             "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name,
                             Me.Name, Nothing)

@@ -386,7 +386,7 @@ Public Class frm_Tipo_Embalagem
         Catch ex As Exception
             ' Drops a pending AddNew or field edits, so a failed save does not leave the recordset
             ' in edit mode for the next Update.
-            Tb_Tipo_Embalagem.CancelUpdate()
+            If Tb_Tipo_Embalagem.State = 1 AndAlso Not Tb_Tipo_Embalagem.BOF AndAlso Not Tb_Tipo_Embalagem.EOF Then Tb_Tipo_Embalagem.CancelUpdate()
 
             Call Trata_Erros(ex.Message &
                              vbNewLine &

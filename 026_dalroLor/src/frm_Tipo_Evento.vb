@@ -364,7 +364,7 @@ Public Class frm_Tipo_Evento
         Catch ex As Exception
             ' Abandons a pending AddNew or edit, so the open recordset is not left in edit mode
             ' after a failed save.
-            TbTipo.CancelUpdate()
+            If TbTipo.State = 1 AndAlso Not TbTipo.BOF AndAlso Not TbTipo.EOF Then TbTipo.CancelUpdate()
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -346,7 +346,7 @@ Public Class frm_Tipo_Orcamento
         Catch ex As Exception
             ' Discards the pending AddNew or edit so the failed values are not carried into the
             ' next save on this recordset.
-            TbTipo_Orcamento.CancelUpdate()
+            If TbTipo_Orcamento.State = 1 AndAlso Not TbTipo_Orcamento.BOF AndAlso Not TbTipo_Orcamento.EOF Then TbTipo_Orcamento.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
     End Sub

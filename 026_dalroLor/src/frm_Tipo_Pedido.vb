@@ -390,7 +390,7 @@ Public Class frm_Tipo_Pedido
         Catch ex As Exception
             ' CancelUpdate drops any pending AddNew or field edits, so the recordset does not stay
             ' in edit mode for the next save.
-            TbTipo_Pedido.CancelUpdate()
+            If TbTipo_Pedido.State = 1 AndAlso Not TbTipo_Pedido.BOF AndAlso Not TbTipo_Pedido.EOF Then TbTipo_Pedido.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
 

@@ -486,7 +486,7 @@ Partial Public Class frm_Transportador_Veiculos
         Catch Ex As Exception
             ' Discards the pending row changes so the recordset is not left mid-edit for the next
             ' save.
-            TbVeiculos.CancelUpdate()
+            If TbVeiculos.State = 1 AndAlso Not TbVeiculos.BOF AndAlso Not TbVeiculos.EOF Then TbVeiculos.CancelUpdate()
             Trata_Erros(Ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -232,7 +232,7 @@ Partial Public Class frm_Transportador_Veiculos_Detalhamento
         Catch ex As Exception
             ' Discards the pending AddNew or field changes so the recordset is not left mid-edit
             ' after a failure.
-            TbVeiculos.CancelUpdate()
+            If TbVeiculos.State = 1 AndAlso Not TbVeiculos.BOF AndAlso Not TbVeiculos.EOF Then TbVeiculos.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine &
                              "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try

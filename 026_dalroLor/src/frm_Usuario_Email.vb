@@ -198,7 +198,7 @@ Public Class frm_Usuario_Email
 
             My.Forms.frm_Principal.st_Status.Text = "Pronto."
         Catch ex As System.Exception
-            TbEmails.CancelUpdate()
+            If TbEmails.State = 1 AndAlso Not TbEmails.BOF AndAlso Not TbEmails.EOF Then TbEmails.CancelUpdate()
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

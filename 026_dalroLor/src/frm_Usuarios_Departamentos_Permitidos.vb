@@ -328,7 +328,7 @@ Public Class frm_Usuarios_Departamentos_Permitidos
             st_Status.Text = "Pronto."
         Catch Exc As Exception
             ' Discards a pending AddNew or edit so the open recordset is not left mid-update.
-            TbFluxograma.CancelUpdate()
+            If TbFluxograma.State = 1 AndAlso Not TbFluxograma.BOF AndAlso Not TbFluxograma.EOF Then TbFluxograma.CancelUpdate()
             Trata_Erros(Exc.Message & vbCrLf & "Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, Name, Nothing)
         End Try
     End Sub

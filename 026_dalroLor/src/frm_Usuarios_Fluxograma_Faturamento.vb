@@ -393,7 +393,7 @@ Public Class frm_Usuarios_Fluxograma_Faturamento
         Catch Exc As Exception
             ' Discards a pending AddNew or field changes so they aren't carried into the next save
             ' attempt.
-            TbFluxograma.CancelUpdate()
+            If TbFluxograma.State = 1 AndAlso Not TbFluxograma.BOF AndAlso Not TbFluxograma.EOF Then TbFluxograma.CancelUpdate()
             Call Trata_Erros(Exc.Message + vbNewLine + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

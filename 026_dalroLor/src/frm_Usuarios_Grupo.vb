@@ -383,7 +383,7 @@ Public Class frm_Usuarios_Grupo
         Catch exc As Exception
             ' Discards a pending AddNew or edit so the recordset is not left in edit mode for the
             ' next save.
-            TbGrupo_Usuario.CancelUpdate()
+            If TbGrupo_Usuario.State = 1 AndAlso Not TbGrupo_Usuario.BOF AndAlso Not TbGrupo_Usuario.EOF Then TbGrupo_Usuario.CancelUpdate()
 
             Trata_Erros(exc.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 

@@ -388,7 +388,7 @@ Public Class frm_Usuarios_Situacoes
         Catch ex As System.Exception
             ' Drops the pending AddNew or edit so the recordset does not stay in edit mode after a
             ' failed save.
-            TbFluxograma.CancelUpdate()
+            If TbFluxograma.State = 1 AndAlso Not TbFluxograma.BOF AndAlso Not TbFluxograma.EOF Then TbFluxograma.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name)
         End Try
     End Sub

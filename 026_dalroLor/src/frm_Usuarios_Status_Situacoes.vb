@@ -371,7 +371,7 @@ Public Class frm_Usuarios_Status_Situacoes
         Catch ex As Exception
             ' This discards a pending AddNew or field edit, so the recordset is not left
             ' mid-update for the next save.
-            TbFluxograma.CancelUpdate()
+            If TbFluxograma.State = 1 AndAlso Not TbFluxograma.BOF AndAlso Not TbFluxograma.EOF Then TbFluxograma.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
 
         End Try

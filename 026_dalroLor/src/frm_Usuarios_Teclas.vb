@@ -171,7 +171,7 @@ Public Class frm_Usuarios_Teclas
         Catch Ex As Exception
             ' Discards the pending field edits so the recordset is not left mid-edit after a
             ' failed save.
-            TbUsuarios_Teclas.CancelUpdate()
+            If TbUsuarios_Teclas.State = 1 AndAlso Not TbUsuarios_Teclas.BOF AndAlso Not TbUsuarios_Teclas.EOF Then TbUsuarios_Teclas.CancelUpdate()
             Call Trata_Erros(Ex.Message & Chr(13) & Chr(10) & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -278,7 +278,7 @@ Public Class frm_Usuarios_Tipo_Eventos
             End If
             st_Status.Text = "Pronto."
         Catch ex As Exception
-            TbFluxograma.CancelUpdate()
+            If TbFluxograma.State = 1 AndAlso Not TbFluxograma.BOF AndAlso Not TbFluxograma.EOF Then TbFluxograma.CancelUpdate()
             Trata_Erros(ex.Message & vbCrLf &
                         "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name,
                         Me.Name, Nothing)

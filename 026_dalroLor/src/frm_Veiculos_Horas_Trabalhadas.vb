@@ -291,7 +291,7 @@ Public Class frm_Veiculos_Horas_Trabalhadas
             frm_Principal.st_Status.Text = "Pronto."
 
         Catch Erro As Exception
-            TbGrupo.CancelUpdate()
+            If TbGrupo.State = 1 AndAlso Not TbGrupo.BOF AndAlso Not TbGrupo.EOF Then TbGrupo.CancelUpdate()
             Call Trata_Erros(Erro.Message & vbCrLf & "Natureza do Evento: " & Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name)
         End Try
     End Sub

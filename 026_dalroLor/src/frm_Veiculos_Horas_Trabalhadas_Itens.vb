@@ -377,7 +377,7 @@ Public Class frm_Veiculos_Horas_Trabalhadas_Itens
 
         Catch ex As Exception
 
-            TbEntidades_Dependentes.CancelUpdate()
+            If TbEntidades_Dependentes.State = 1 AndAlso Not TbEntidades_Dependentes.BOF AndAlso Not TbEntidades_Dependentes.EOF Then TbEntidades_Dependentes.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine &
                               "Natureza do Evento: " &
                               MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)

@@ -387,7 +387,7 @@ Public Class frm_Veiculos_Modelo
         Catch Ex As Exception
             ' Discards the pending edit or added row, so the recordset is not left mid-update for
             ' the next save.
-            TbModelo.CancelUpdate()
+            If TbModelo.State = 1 AndAlso Not TbModelo.BOF AndAlso Not TbModelo.EOF Then TbModelo.CancelUpdate()
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
 

@@ -344,7 +344,7 @@ Partial Public Class frm_Vendedor
 
             ' Discards the pending AddNew or edit so the recordset is not left in edit mode after
             ' a failed save.
-            TbClientes.CancelUpdate()
+            If TbClientes.State = 1 AndAlso Not TbClientes.BOF AndAlso Not TbClientes.EOF Then TbClientes.CancelUpdate()
 
             Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 

@@ -392,7 +392,7 @@ Public Class frm_Vendedor_Comissao
         Catch ex As Exception
             ' Discards the pending AddNew or field edits so the recordset is not left in an edit
             ' state.
-            TbVendedorItens.CancelUpdate()
+            If TbVendedorItens.State = 1 AndAlso Not TbVendedorItens.BOF AndAlso Not TbVendedorItens.EOF Then TbVendedorItens.CancelUpdate()
             Trata_Erros(ex.Message & ControlChars.NewLine &
                 "Natureza do Evento: " & Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name)
 
