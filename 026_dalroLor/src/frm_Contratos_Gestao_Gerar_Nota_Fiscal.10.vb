@@ -361,6 +361,7 @@ Partial Public Class frm_Contratos_Gestao_Gerar_Nota_Fiscal
     End Sub
 
     Private Sub dgv_Contratos_EditingControlShowing(sender As Object, e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgv_Contratos.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros_Decimal
         ' The decimal key handler is attached only when the cell being edited is in column index
         ' 12. Every other column keeps unfiltered input.
         If CType(sender, System.Windows.Forms.DataGridView).CurrentCell.ColumnIndex = 12 Then

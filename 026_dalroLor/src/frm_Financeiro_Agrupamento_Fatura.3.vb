@@ -6,6 +6,7 @@ Partial Public Class frm_Financeiro_Agrupamento_Fatura
     'Atributos
 
     Private Sub dgv_Titulos_EditingControlShowing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgv_Titulos.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros_Decimal
         ' Column indexes are positional, so reordering grid columns changes which cells get the
         ' decimal-only key filter.
         If CType(sender, DataGridView).CurrentCell.ColumnIndex = 17 Then

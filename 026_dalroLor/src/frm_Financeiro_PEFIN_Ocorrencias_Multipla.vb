@@ -567,6 +567,7 @@ Public Class frm_Financeiro_PEFIN_Ocorrencias_Multipla
 
     End Sub
     Private Sub dgv_Titulos_EditingControlShowing(sender As Object, e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgv_Titulos.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros_Decimal
 
         If CType(sender, DataGridView).CurrentCell.ColumnIndex = 15 Then
 

@@ -470,6 +470,8 @@ Partial Public Class frm_Financeiro_Renegociacao
     End Sub
 
     Private Sub dgv_Pesquisa_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Pesquisa.EditingControlShowing
+        RemoveHandler e.Control.Validating, AddressOf Grid_Validar_Desconto
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Validar_Desconto_KEyPress
         Dim wS_Coluna_atual As Integer = CType(sender, DataGridView).CurrentCell.ColumnIndex
 
         ' Column index 10 is fixed here, so the discount handlers follow that position and not the

@@ -493,6 +493,7 @@ Partial Public Class frm_Importa_Dados_Ultimos_Lancamentos
     End Sub
 
     Private Sub dgv_Pesquisa_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Pesquisa.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, New KeyPressEventHandler(AddressOf Grid_Numeros_Decimal)
         ' Column index 8 is positional. Reordering or inserting grid columns changes which column
         ' gets decimal-only typing and the non-empty check.
         If DirectCast(sender, DataGridView).CurrentCell.ColumnIndex = 8 Then

@@ -311,6 +311,7 @@ Sair:
     End Sub
 
     Private Sub dgv_Pesquisa_EditingControlShowing(sender As System.Object, e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgv_Pesquisa.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros_Decimal
         Select Case CType(sender, DataGridView).CurrentCell.ColumnIndex
             ' This matches the column by position, not by name. Moving the grid's columns changes
             ' which column gets the decimal-only key filter.

@@ -46,6 +46,7 @@ Partial Public Class frm_PesqMateriais_Gravar_Ordem_Compra_Itens
     End Sub
 
     Private Sub dgv_Pesquisa_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Pesquisa.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros_Decimal
 
 
         ' Columns are matched by index, so reordering the grid columns changes which cells accept

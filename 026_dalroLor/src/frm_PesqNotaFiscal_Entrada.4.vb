@@ -76,6 +76,7 @@ Partial Public Class frm_PesqNotaFiscal_Entrada
     End Sub
 
     Private Sub dgv_Pesquisa_Itens_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Pesquisa_Itens.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Procedures.Grid_Numeros_Decimal
 
         ' Matches by column position, not name. Reordering the designed columns moves the decimal
         ' key filter to a different column.

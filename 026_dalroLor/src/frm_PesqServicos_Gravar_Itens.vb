@@ -1260,6 +1260,7 @@ Public Class frm_PesqServicos_Gravar_Itens
     ''' the decimal key filter.
     ''' </summary>
     Private Sub dgv_Pesquisa_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Pesquisa.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros_Decimal
 
         Dim Col As Integer
 

@@ -66,6 +66,7 @@ Partial Public Class frm_Tabela_Precos_Manutencao
     End Sub
 
     Private Sub dgv_Pesquisa_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Pesquisa.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Procedures.Grid_Numeros_Decimal
 
         Dim Coluna As String = CType(sender, DataGridView).CurrentCell.OwningColumn.Name
         Select Case Coluna

@@ -4,6 +4,7 @@ Partial Public Class frm_Usuarios_Acessos
     Inherits System.Windows.Forms.Form
 
     Private Sub dgv_Acessos_Compras_EditingControlShowing(sender As Object, e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Compras.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros
 
         ' Only the editor for column 9 gets the Grid_Numeros key handler; the index must follow
         ' the grid's column order.
@@ -14,6 +15,7 @@ Partial Public Class frm_Usuarios_Acessos
     End Sub
 
     Private Sub dgv_Acessos_Contabilidade_EditingControlShowing(sender As Object, e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Contabilidade.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros
 
         If CType(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then ' index of column
             AddHandler e.Control.KeyPress, AddressOf Grid_Numeros
@@ -22,6 +24,7 @@ Partial Public Class frm_Usuarios_Acessos
     End Sub
 
     Private Sub dgv_Acessos_CTE_EditingControlShowing(sender As Object, e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_CTE.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros
 
         If CType(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then ' index of column
             AddHandler e.Control.KeyPress, AddressOf Grid_Numeros
@@ -30,6 +33,7 @@ Partial Public Class frm_Usuarios_Acessos
     End Sub
 
     Private Sub dgv_Acessos_Estoque_EditingControlShowing(sender As Object, e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Estoque.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros
 
         If CType(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then ' index of column
             AddHandler e.Control.KeyPress, AddressOf Grid_Numeros
@@ -38,6 +42,7 @@ Partial Public Class frm_Usuarios_Acessos
     End Sub
 
     Private Sub dgv_Acessos_Exportacao_EditingControlShowing(sender As Object, e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Exportacao.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros
 
         If CType(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then ' index of column
             AddHandler e.Control.KeyPress, AddressOf Grid_Numeros
@@ -46,6 +51,7 @@ Partial Public Class frm_Usuarios_Acessos
     End Sub
 
     Private Sub dgv_Acessos_Financeiro_EditingControlShowing(sender As Object, e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Financeiro.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros
 
         If CType(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then ' index of column
             AddHandler e.Control.KeyPress, AddressOf Grid_Numeros
@@ -54,6 +60,7 @@ Partial Public Class frm_Usuarios_Acessos
     End Sub
 
     Private Sub dgv_Acessos_Gerenciador_EditingControlShowing(sender As Object, e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Gerenciador.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros
 
         If CType(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then ' index of column
             AddHandler e.Control.KeyPress, AddressOf Grid_Numeros
@@ -62,6 +69,7 @@ Partial Public Class frm_Usuarios_Acessos
     End Sub
 
     Private Sub dgv_Acessos_NFE_EditingControlShowing(sender As Object, e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_NFE.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros
 
         If CType(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then ' index of column
             AddHandler e.Control.KeyPress, AddressOf Grid_Numeros

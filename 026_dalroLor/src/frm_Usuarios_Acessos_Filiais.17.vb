@@ -134,6 +134,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
     End Sub
 
     Private Sub dgv_Acessos_Faturamento_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Faturamento.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, New KeyPressEventHandler(AddressOf Grid_Numeros)
 
         If DirectCast(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
 
@@ -144,6 +145,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
     End Sub
 
     Private Sub dgv_Acessos_Administracao_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Administracao.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, New KeyPressEventHandler(AddressOf Grid_Numeros)
 
         If DirectCast(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
 
@@ -154,6 +156,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
     End Sub
 
     Private Sub dgv_Acessos_Agricola_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Agricola.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, New KeyPressEventHandler(AddressOf Grid_Numeros)
 
         If DirectCast(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
 
@@ -164,6 +167,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
     End Sub
 
     Private Sub dgv_Acessos_Compras_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Compras.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, New KeyPressEventHandler(AddressOf Grid_Numeros)
 
         If DirectCast(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
 
@@ -174,6 +178,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
     End Sub
 
     Private Sub dgv_Acessos_Contabilidade_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Contabilidade.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, New KeyPressEventHandler(AddressOf Grid_Numeros)
 
         If DirectCast(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
 
@@ -184,6 +189,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
     End Sub
 
     Private Sub dgv_Acessos_CTE_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_CTE.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, New KeyPressEventHandler(AddressOf Grid_Numeros)
 
         If DirectCast(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
 
@@ -194,6 +200,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
     End Sub
 
     Private Sub dgv_Acessos_Estoque_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Estoque.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, New KeyPressEventHandler(AddressOf Grid_Numeros)
 
         If DirectCast(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
 
@@ -204,6 +211,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
     End Sub
 
     Private Sub dgv_Acessos_Exportacao_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Exportacao.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, New KeyPressEventHandler(AddressOf Grid_Numeros)
 
         If DirectCast(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
 
@@ -214,6 +222,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
     End Sub
 
     Private Sub dgv_Acessos_Financeiro_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Financeiro.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, New KeyPressEventHandler(AddressOf Grid_Numeros)
 
         If DirectCast(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
 
@@ -224,6 +233,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
     End Sub
 
     Private Sub dgv_Acessos_Gerenciador_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Gerenciador.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, New KeyPressEventHandler(AddressOf Grid_Numeros)
 
         If DirectCast(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
 
@@ -234,6 +244,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
     End Sub
 
     Private Sub dgv_Acessos_NFE_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_NFE.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, New KeyPressEventHandler(AddressOf Grid_Numeros)
 
         If DirectCast(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
 

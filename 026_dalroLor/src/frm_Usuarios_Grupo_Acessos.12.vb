@@ -392,6 +392,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
     End Sub
 
     Private Sub dgv_Acessos_Faturamento_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Faturamento.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros
 
         Dim dgvXX As DataGridView = CType(sender, DataGridView)
 
@@ -411,6 +412,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
     End Sub
 
     Private Sub dgv_Acessos_Administracao_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Administracao.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros
 
         Dim dgvXX As DataGridView = CType(sender, DataGridView)
 
@@ -427,6 +429,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
     End Sub
 
     Private Sub dgv_Acessos_Agricola_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Agricola.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros
 
         Dim dgvXX As DataGridView = CType(sender, DataGridView)
 
@@ -443,6 +446,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
     End Sub
 
     Private Sub dgv_Acessos_Compras_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Compras.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros
 
         Dim dgvXX As DataGridView = CType(sender, DataGridView)
 
@@ -459,6 +463,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
     End Sub
 
     Private Sub dgv_Acessos_Contabilidade_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Contabilidade.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros
         Dim dgvXX As DataGridView = CType(sender, DataGridView)
 
         With dgvXX

@@ -8,36 +8,42 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
     Inherits System.Windows.Forms.Form
 
     Private Sub dgv_Acessos_CTE_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_CTE.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros
         If CType(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
             AddHandler e.Control.KeyPress, AddressOf Grid_Numeros
         End If
     End Sub
 
     Private Sub dgv_Acessos_Estoque_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Estoque.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros
         If CType(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
             AddHandler e.Control.KeyPress, AddressOf Grid_Numeros
         End If
     End Sub
 
     Private Sub dgv_Acessos_Exportacao_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Exportacao.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros
         If CType(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
             AddHandler e.Control.KeyPress, AddressOf Grid_Numeros
         End If
     End Sub
 
     Private Sub dgv_Acessos_Financeiro_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Financeiro.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros
         If CType(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
             AddHandler e.Control.KeyPress, AddressOf Grid_Numeros
         End If
     End Sub
 
     Private Sub dgv_Acessos_Gerenciador_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Gerenciador.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros
         If CType(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
             AddHandler e.Control.KeyPress, AddressOf Grid_Numeros
         End If
     End Sub
 
     Private Sub dgv_Acessos_NFE_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_NFE.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros
         If CType(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
             AddHandler e.Control.KeyPress, AddressOf Grid_Numeros
         End If

@@ -92,6 +92,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
         End Try
     End Sub
     Private Sub dgv_Acessos_Faturamento_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Faturamento.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros
         'Tratar Grid para Aceitar somente Números
         Select Case DirectCast(sender, DataGridView).CurrentCell.ColumnIndex
             Case 9
@@ -101,6 +102,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
     End Sub
 
     Private Sub dgv_Acessos_Administracao_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Administracao.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros
         'Tratar Grid para Aceitar somente Números
         Select Case DirectCast(sender, DataGridView).CurrentCell.ColumnIndex
             Case 9
@@ -109,6 +111,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
         End Select
     End Sub
     Private Sub dgv_Acessos_Agricola_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Agricola.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros
         'Tratar Grid para Aceitar somente Números
         Select Case DirectCast(sender, DataGridView).CurrentCell.ColumnIndex
             Case 9
@@ -117,6 +120,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
         End Select
     End Sub
     Private Sub dgv_Acessos_Compras_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Compras.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros
         'Tratar Grid para Aceitar somente Números
         Select Case DirectCast(sender, DataGridView).CurrentCell.ColumnIndex
             Case 9
@@ -125,6 +129,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
         End Select
     End Sub
     Private Sub dgv_Acessos_Contabilidade_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Contabilidade.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros
         'Tratar Grid para Aceitar somente Números
         Select Case DirectCast(sender, DataGridView).CurrentCell.ColumnIndex
             Case 9
@@ -133,6 +138,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
         End Select
     End Sub
     Private Sub dgv_Acessos_CTE_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_CTE.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros
         'Tratar Grid para Aceitar somente Números
         Select Case DirectCast(sender, DataGridView).CurrentCell.ColumnIndex
             Case 9
@@ -141,6 +147,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
         End Select
     End Sub
     Private Sub dgv_Acessos_Estoque_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Estoque.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros
         'Tratar Grid para Aceitar somente Números
         Select Case DirectCast(sender, DataGridView).CurrentCell.ColumnIndex
             Case 9
@@ -149,6 +156,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
         End Select
     End Sub
     Private Sub dgv_Acessos_Exportacao_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Exportacao.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros
         'Tratar Grid para Aceitar somente Números
         Select Case DirectCast(sender, DataGridView).CurrentCell.ColumnIndex
             Case 9
@@ -157,6 +165,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
         End Select
     End Sub
     Private Sub dgv_Acessos_Financeiro_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Financeiro.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros
         'Tratar Grid para Aceitar somente Números
         Select Case DirectCast(sender, DataGridView).CurrentCell.ColumnIndex
             Case 9
@@ -165,6 +174,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
         End Select
     End Sub
     Private Sub dgv_Acessos_Gerenciador_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Gerenciador.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros
         'Tratar Grid para Aceitar somente Números
         Select Case DirectCast(sender, DataGridView).CurrentCell.ColumnIndex
             Case 9
@@ -173,6 +183,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
         End Select
     End Sub
     Private Sub dgv_Acessos_NFE_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_NFE.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros
         'Tratar Grid para Aceitar somente Números
         Select Case DirectCast(sender, DataGridView).CurrentCell.ColumnIndex
             Case 9

@@ -497,6 +497,7 @@ Public Class frm_Usuarios_Visualiza_Permissoes
     ''' Users can change the on-screen order because AllowUserToOrderColumns is on.
     ''' </summary>
     Private Sub dgv_Acessos_Usuarios_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgv_Acessos_Usuarios.EditingControlShowing
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros
         'Se a digitação da COLUNA (X) for igual a 9 ela deixa somente numeros em tempo de digitação...
         If DirectCast(sender, DataGridView).CurrentCell.ColumnIndex = 9 Then
             AddHandler e.Control.KeyPress, AddressOf Grid_Numeros
