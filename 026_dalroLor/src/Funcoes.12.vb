@@ -396,7 +396,7 @@ Final:
                 "WHERE (X_SERVICO = 0) " &
                     "AND (CD_MATERIAL = " & Cod_Material_Sql & " OR CD_CODBARRA = '" & Cod_Produto_Sql & "' OR CD_IDENTIFICACAO = '" & Cod_Produto_Sql & "') " &
                     "AND (X_ATIVO = 1) " &
-                    "AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%' OR CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+                    "AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
 
             ' CD_FILIAL_MATERIAL is a semicolon-separated branch list, NULL for all branches. With
             ' branch 2, the values 2, 1;2 and 2;5 all match.
@@ -413,7 +413,7 @@ Final:
                         "WHERE (X_SERVICO = 0) " &
                             "AND (CD_MATERIAL = " & Cod_Material_Sql & " OR CD_CODBARRA = '" & Cod_Produto_Sql & "' OR CD_IDENTIFICACAO = '" & Cod_Produto_Sql & "'" & Get_Materiais_Codigo_Identificacao(Cod_Produto, False, False) & ") " &
                             "AND (X_ATIVO = 1) " &
-                            "AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%' OR CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+                            "AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Formulario.Name, 0, rs_Select, Cmd_SQL)
                     Cmd_SQL = String.Empty
                 End If

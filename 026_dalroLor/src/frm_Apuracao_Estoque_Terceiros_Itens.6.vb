@@ -178,13 +178,13 @@ Partial Public Class frm_Apuracao_Estoque_Terceiros_Itens
                 If X_Controlar_Estoque_Servicos = False Then
                     SQL = "SELECT CD_MATERIAL, DS_MATERIAL, DS_ABREVIATURA, AL_IPI " &
                           "FROM DBO.SEL_MATERIAIS " &
-                          "WHERE (X_SERVICO = 0) AND (CD_MATERIAL = " & txt_Produto.Text & " OR CD_CODBARRA = '" & txt_Produto.Text & "' OR CD_IDENTIFICACAO = '" & txt_Produto.Text & "') AND (X_ATIVO = 1) AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Cd_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Cd_Filial & "%' OR CD_FILIAL_MATERIAL LIKE '%" & Cd_Filial & ";%') " &
+                          "WHERE (X_SERVICO = 0) AND (CD_MATERIAL = " & txt_Produto.Text & " OR CD_CODBARRA = '" & txt_Produto.Text & "' OR CD_IDENTIFICACAO = '" & txt_Produto.Text & "') AND (X_ATIVO = 1) AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Cd_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Cd_Filial & "' OR CD_FILIAL_MATERIAL LIKE '" & Cd_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Cd_Filial & ";%') " &
                           "ORDER BY CASE WHEN CD_IDENTIFICACAO = '" & txt_Produto.Text & "' THEN CD_MATERIAL END"
 
                 Else
                     SQL = "SELECT CD_MATERIAL, DS_MATERIAL, DS_ABREVIATURA, AL_IPI " &
                           "FROM DBO.SEL_MATERIAIS " &
-                          "WHERE(CD_MATERIAL = " & txt_Produto.Text & " OR CD_CODBARRA = '" & txt_Produto.Text & "' OR CD_IDENTIFICACAO = '" & txt_Produto.Text & "') AND (X_ATIVO = 1) AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Cd_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Cd_Filial & "%' OR CD_FILIAL_MATERIAL LIKE '%" & Cd_Filial & ";%') " &
+                          "WHERE(CD_MATERIAL = " & txt_Produto.Text & " OR CD_CODBARRA = '" & txt_Produto.Text & "' OR CD_IDENTIFICACAO = '" & txt_Produto.Text & "') AND (X_ATIVO = 1) AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Cd_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Cd_Filial & "' OR CD_FILIAL_MATERIAL LIKE '" & Cd_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Cd_Filial & ";%') " &
                           "ORDER BY CASE WHEN CD_IDENTIFICACAO = '" & txt_Produto.Text & "' THEN CD_MATERIAL END"
 
                 End If

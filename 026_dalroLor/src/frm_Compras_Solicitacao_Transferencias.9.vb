@@ -105,8 +105,8 @@ Partial Public Class frm_Compras_Solicitacao_Transferencias
                                       "(" & Filtro_Codigo_Material(Codigo_Barras) & " OR CD_CODBARRA = '" & Replace(Codigo_Barras, "'", "''") & "' OR CD_IDENTIFICACAO = '" & Replace(Codigo_Barras, "'", "''") & "'" & _
                                       Get_Materiais_Codigo_Identificacao(Codigo_Barras, False, False) & ")" & _
                                       " AND (X_ATIVO = 1) AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "'" & _
-                                      " OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%'" & _
-                                      " OR CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+                                      " OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "'" & _
+                                      " OR CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
 
                             Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Name, 0, Rst_Materiais, Comando)
                             Comando = String.Empty

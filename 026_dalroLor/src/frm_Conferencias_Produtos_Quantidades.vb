@@ -41,7 +41,7 @@ Public Class frm_Conferencias_Produtos_Quantidades
             Ds_Titulos.Clear()
             '
             ' código do produto
-            Set_Data_Pesquisa("SELECT CD_MATERIAL, DS_MATERIAL FROM DBO.SEL_MATERIAIS WHERE (CD_CODBARRA = '" & frm_Orcamentos_Conferencia_Entrega.txt_Produto.Text.Replace("'", "''") & "' OR CD_IDENTIFICACAO = '" & frm_Orcamentos_Conferencia_Entrega.txt_Produto.Text.Replace("'", "''") & "') AND (X_ATIVO = 1) AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%' OR CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')", _
+            Set_Data_Pesquisa("SELECT CD_MATERIAL, DS_MATERIAL FROM DBO.SEL_MATERIAIS WHERE (CD_CODBARRA = '" & frm_Orcamentos_Conferencia_Entrega.txt_Produto.Text.Replace("'", "''") & "' OR CD_IDENTIFICACAO = '" & frm_Orcamentos_Conferencia_Entrega.txt_Produto.Text.Replace("'", "''") & "') AND (X_ATIVO = 1) AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')", _
                               Ds_Titulos, _
                               "DBO.TMP_ORCAMENTOS_ITENS_CONTROLE_ENTREGA", 0)
             '

@@ -421,13 +421,13 @@ Public Class frm_Consulta_Indices_Venda_Forma_Pagto
                     Texto = "SELECT CD_MATERIAL, DS_MATERIAL, DS_ABREVIATURA, AL_IPI FROM DBO.SEL_MATERIAIS " &
                             "WHERE (X_SERVICO = 0) AND (CD_MATERIAL = " & txt_Produto.Text & " OR CD_CODBARRA = '" & txt_Produto.Text & "' OR CD_IDENTIFICACAO = '" & txt_Produto.Text & "')" &
                             " AND (X_ATIVO = 1)" &
-                            " AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Cd_Filial_Logada & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Cd_Filial_Logada & "%' OR CD_FILIAL_MATERIAL LIKE '%" & Cd_Filial_Logada & ";%')" &
+                            " AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Cd_Filial_Logada & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Cd_Filial_Logada & "' OR CD_FILIAL_MATERIAL LIKE '" & Cd_Filial_Logada & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Cd_Filial_Logada & ";%')" &
                             " ORDER BY CASE WHEN CD_IDENTIFICACAO = '" & txt_Produto.Text & "' THEN CD_MATERIAL END"
                 Else
                     Texto = "SELECT CD_MATERIAL, DS_MATERIAL, DS_ABREVIATURA, AL_IPI FROM DBO.SEL_MATERIAIS " &
                             "WHERE(CD_MATERIAL = " & txt_Produto.Text & " OR CD_CODBARRA = '" & txt_Produto.Text & "' OR CD_IDENTIFICACAO = '" & txt_Produto.Text & "')" &
                             " AND (X_ATIVO = 1)" &
-                            " AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Cd_Filial_Logada & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Cd_Filial_Logada & "%' OR CD_FILIAL_MATERIAL LIKE '%" & Cd_Filial_Logada & ";%')" &
+                            " AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Cd_Filial_Logada & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Cd_Filial_Logada & "' OR CD_FILIAL_MATERIAL LIKE '" & Cd_Filial_Logada & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Cd_Filial_Logada & ";%')" &
                             " ORDER BY CASE WHEN CD_IDENTIFICACAO = '" & txt_Produto.Text & "' THEN CD_MATERIAL END"
                 End If
 
@@ -444,12 +444,12 @@ Public Class frm_Consulta_Indices_Venda_Forma_Pagto
                             Texto = "SELECT CD_MATERIAL, DS_MATERIAL FROM DBO.SEL_MATERIAIS " &
                                     "WHERE (X_SERVICO = 0) AND (CD_MATERIAL = " & txt_Produto.Text & " OR CD_CODBARRA = '" & txt_Produto.Text & "' OR CD_IDENTIFICACAO = '" & txt_Produto.Text & "'" & Get_Materiais_Codigo_Identificacao(txt_Produto.Text, False, False) & ")" &
                                     " AND (X_ATIVO = 1)" &
-                                    " AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%' OR CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+                                    " AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
                         Else
                             Texto = "SELECT CD_MATERIAL, DS_MATERIAL FROM DBO.SEL_MATERIAIS " &
                                     "WHERE (CD_MATERIAL = " & txt_Produto.Text & " OR CD_CODBARRA = '" & txt_Produto.Text & "' OR CD_IDENTIFICACAO = '" & txt_Produto.Text & "'" & Get_Materiais_Codigo_Identificacao(txt_Produto.Text, False, False) & ")" &
                                     " AND (X_ATIVO = 1)" &
-                                    " AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%' OR CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+                                    " AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
                         End If
 
                         Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, tab_Geral, Texto)

@@ -290,7 +290,7 @@ Partial Public Class frm_Contratos_Gestao
                             .ActiveConnection = ConexaoBd.CnBanco
                             .CursorLocation = CursorLocationEnum.adUseServer
 
-                            query = String.Format("SELECT DS_MATERIAL FROM DBO.TBL_MATERIAIS WHERE X_SERVICO = 1 AND CD_MATERIAL = {0} AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL LIKE '%{1}%')", Me.txt_Servico.Text, Variaveis.Codigo_Filial)
+                            query = String.Format("SELECT DS_MATERIAL FROM DBO.TBL_MATERIAIS WHERE X_SERVICO = 1 AND CD_MATERIAL = {0} AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '{1}' OR CD_FILIAL_MATERIAL LIKE '%;{1}' OR CD_FILIAL_MATERIAL LIKE '{1};%' OR CD_FILIAL_MATERIAL LIKE '%;{1};%')", Me.txt_Servico.Text, Variaveis.Codigo_Filial)
                             Call Procedures.Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst, query)
                             query = String.Empty
                             If .RecordCount = 0 Then

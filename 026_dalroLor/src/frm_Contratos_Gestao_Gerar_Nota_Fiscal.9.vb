@@ -29,9 +29,9 @@ Partial Public Class frm_Contratos_Gestao_Gerar_Nota_Fiscal
                     .CursorLocation = CursorLocationEnum.adUseClient
 
                     ' Only rows flagged X_SERVICO = 1 qualify. A NULL CD_FILIAL_MATERIAL matches
-                    ' every branch, and LIKE '%x%' matches the branch code anywhere in the column,
-                    ' so a Codigo_Filial of 1 also matches a stored value containing "10" or "21".
-                    SQL = String.Format("SELECT DS_MATERIAL AS DS_SERVICO FROM DBO.TBL_MATERIAIS WHERE X_SERVICO = 1 AND CD_MATERIAL = {0} AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL LIKE '%{1}%')", txt_Servico.Text, Variaveis.Codigo_Filial)
+                    ' every branch; otherwise Codigo_Filial must be the value or one element of its
+                    ' ';' list, so a Codigo_Filial of 1 does not match "10;21".
+                    SQL = String.Format("SELECT DS_MATERIAL AS DS_SERVICO FROM DBO.TBL_MATERIAIS WHERE X_SERVICO = 1 AND CD_MATERIAL = {0} AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '{1}' OR CD_FILIAL_MATERIAL LIKE '%;{1}' OR CD_FILIAL_MATERIAL LIKE '{1};%' OR CD_FILIAL_MATERIAL LIKE '%;{1};%')", txt_Servico.Text, Variaveis.Codigo_Filial)
                     Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Name, 0, Rst_Serv, SQL) : SQL = String.Empty
 
                     If .RecordCount = 0 Then

@@ -41,7 +41,7 @@ Partial Public Class frm_Contratos_Gestao_Valores_Fixos
                                 "FROM DBO.TBL_MATERIAIS " &
                                 "WHERE X_SERVICO = 1 AND " &
                                         "CD_MATERIAL = {0} AND " &
-                                        "(CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL LIKE '%{1}%')",
+                                        "(CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '{1}' OR CD_FILIAL_MATERIAL LIKE '%;{1}' OR CD_FILIAL_MATERIAL LIKE '{1};%' OR CD_FILIAL_MATERIAL LIKE '%;{1};%')",
                                         txt_Servico.Text,
                                         Codigo_Filial)
 

@@ -314,9 +314,9 @@ Partial Public Class frm_Contratos_Gestao_Valores_Variaveis
                 With lRecordSet
                     .ActiveConnection = CnBanco
                     .CursorLocation = CursorLocationEnum.adUseClient
-                    ' A service matches when it has no branch or when its branch column contains
-                    ' Codigo_Filial. Only rows with X_SERVICO = 1 are services.
-                    Consulta = $"SELECT DS_MATERIAL, VL_VENDA FROM DBO.TBL_MATERIAIS WHERE X_SERVICO = 1 AND CD_MATERIAL = {Trim(txt_Servico.Text)} AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL LIKE '%{Codigo_Filial}%')"
+                    ' A service matches when it has no branch or when Codigo_Filial is one element of
+                    ' its ';' branch list. Only rows with X_SERVICO = 1 are services.
+                    Consulta = $"SELECT DS_MATERIAL, VL_VENDA FROM DBO.TBL_MATERIAIS WHERE X_SERVICO = 1 AND CD_MATERIAL = {Trim(txt_Servico.Text)} AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '{Codigo_Filial}' OR CD_FILIAL_MATERIAL LIKE '%;{Codigo_Filial}' OR CD_FILIAL_MATERIAL LIKE '{Codigo_Filial};%' OR CD_FILIAL_MATERIAL LIKE '%;{Codigo_Filial};%')"
 
                     Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name(), Me.Name, 0, lRecordSet, Consulta)
                     Consulta = String.Empty

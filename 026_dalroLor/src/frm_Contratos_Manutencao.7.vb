@@ -189,11 +189,11 @@ Partial Public Class frm_Contratos_Manutencao
 
                     ' A service matches the branch when CD_FILIAL_MATERIAL is NULL (every branch),
                     ' equals Codigo_Filial, or holds it inside a semicolon list. For example,
-                    ' '1;3;5' matches Codigo_Filial '3' through the '%;3%' pattern.
+                    ' '1;3;5' matches Codigo_Filial '3' through the '%;3;%' pattern.
                     strSql = "SELECT CD_MATERIAL, DS_MATERIAL AS DS_SERVICO, DS_ABREVIATURA, VL_VENDA " & _
                              "FROM DBO.SEL_MATERIAIS " & _
                              "WHERE X_SERVICO = 1 AND CD_MATERIAL = " & cdServico.ToString() & _
-                             " AND (X_ATIVO = 1) AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%' OR CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+                             " AND (X_ATIVO = 1) AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
 
                     Abrir_RecordSet(MethodBase.GetCurrentMethod().Name, Me.Name, 0, RecordSet, strSql)
                     strSql = String.Empty

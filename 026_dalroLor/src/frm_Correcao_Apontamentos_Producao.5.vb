@@ -35,14 +35,14 @@ Partial Public Class frm_Correcao_Apontamentos_Producao
                     ' The material may be typed as its own code, its barcode or its identification
                     ' code. The branch filter accepts materials with no branch, exactly this
                     ' branch, or a semicolon list holding it; with Codigo_Filial 3, a
-                    ' CD_FILIAL_MATERIAL of "1;3" matches through '%;3%'.
+                    ' CD_FILIAL_MATERIAL of "1;3" matches through '%;3'.
                     X_Comando = "SELECT CD_MATERIAL, DS_MATERIAL, DS_ABREVIATURA " &
                                 "FROM DBO.SEL_MATERIAIS " &
                                 "WHERE (CD_MATERIAL = " & txt_Produto.Text & " OR CD_CODBARRA = '" & txt_Produto.Text & "' OR CD_IDENTIFICACAO = '" & txt_Produto.Text & "') AND (" &
                                 "CD_FILIAL_MATERIAL IS NULL OR " &
                                 "CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR " &
-                                "CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%' OR " &
-                                "CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+                                "CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "' OR " &
+                                "CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
                     Call Procedures.Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst, X_Comando)
 
                     X_Comando = String.Empty
@@ -60,8 +60,8 @@ Partial Public Class frm_Correcao_Apontamentos_Producao
                                     "WHERE (CD_MATERIAL = " & txt_Produto.Text & " OR CD_CODBARRA = '" & txt_Produto.Text & "' OR CD_IDENTIFICACAO = '" & txt_Produto.Text & "'" & Funcoes.Get_Materiais_Codigo_Identificacao(txt_Produto.Text, False, False) & ") AND (" &
                                     "CD_FILIAL_MATERIAL IS NULL OR " &
                                     "CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR " &
-                                    "CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%' OR " &
-                                    "CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+                                    "CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "' OR " &
+                                    "CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
                         Call Procedures.Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst, X_Comando)
 
                         X_Comando = String.Empty

@@ -656,7 +656,7 @@ Public Class frm_Correcao_Apontamentos_Producao_Insumos
                     "') AND (CD_FILIAL_MATERIAL IS NULL" &
                     " OR CD_FILIAL_MATERIAL = '" & Codigo_Filial &
                     "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial &
-                    "%' OR CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+                    "' OR CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbMateriais, SQL)
                 SQL = String.Empty
                 If X_Pesquisa_Cod_Identificacao_Vinculado = True And TbMateriais.RecordCount = 0 Then
@@ -669,7 +669,7 @@ Public Class frm_Correcao_Apontamentos_Producao_Insumos
                     ") AND (CD_FILIAL_MATERIAL IS NULL" &
                     " OR CD_FILIAL_MATERIAL = '" & Codigo_Filial &
                     "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial &
-                    "%' OR CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+                    "' OR CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbMateriais, SQL)
                     SQL = String.Empty
                 End If
@@ -864,7 +864,7 @@ Public Class frm_Correcao_Apontamentos_Producao_Insumos
                     "') AND (CD_FILIAL_MATERIAL IS NULL" &
                     " OR CD_FILIAL_MATERIAL = '" & Codigo_Filial &
                     "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial &
-                    "%' OR CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+                    "' OR CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbMateriais, SQL)
                 SQL = String.Empty
                 If X_Pesquisa_Cod_Identificacao_Vinculado = True And TbMateriais.RecordCount = 0 Then
@@ -877,7 +877,7 @@ Public Class frm_Correcao_Apontamentos_Producao_Insumos
                     ") AND (CD_FILIAL_MATERIAL IS NULL" &
                     " OR CD_FILIAL_MATERIAL = '" & Codigo_Filial &
                     "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial &
-                    "%' OR CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+                    "' OR CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbMateriais, SQL)
                     SQL = String.Empty
                 End If

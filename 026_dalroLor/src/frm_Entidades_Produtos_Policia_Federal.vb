@@ -1268,8 +1268,8 @@ Public Class frm_Entidades_Produtos_Policia_Federal
 
                     ' Only non-service materials are accepted, either with no branch list or with
                     ' this branch in their semicolon list. Example: CD_FILIAL_MATERIAL '1;3'
-                    ' matches branch 3 through the '%;3%' pattern.
-                    Str_Sql = "SELECT DS_MATERIAL FROM DBO.SEL_MATERIAIS WHERE X_SERVICO = 0 AND CD_MATERIAL = " & CLng(Me.txt_Produto.Text) & " AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%' OR CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+                    ' matches branch 3 through the '%;3' pattern.
+                    Str_Sql = "SELECT DS_MATERIAL FROM DBO.SEL_MATERIAIS WHERE X_SERVICO = 0 AND CD_MATERIAL = " & CLng(Me.txt_Produto.Text) & " AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
                     Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Name, 0, Tb_Pesq, Str_Sql)
                     Str_Sql = String.Empty
 

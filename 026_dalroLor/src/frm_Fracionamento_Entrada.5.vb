@@ -40,8 +40,8 @@ Partial Public Class frm_Fracionamento_Entrada
 						" OR CD_CODBARRA = '" & txt_Produto.Text.ToString() & "' OR CD_IDENTIFICACAO = '" & txt_Produto.Text & "') " &
 						"AND (CD_FILIAL = " & frm_Fracionamento.ed_Filial.Text & ") AND (X_ATIVO = 1) " &
 						"AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "'" &
-						" OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%'" &
-						" OR CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+						" OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "'" &
+						" OR CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
 
 					Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, 0, Rst, vSQL)
 
@@ -59,8 +59,8 @@ Partial Public Class frm_Fracionamento_Entrada
 								" OR CD_CODBARRA = '" & txt_Produto.Text & "' OR CD_IDENTIFICACAO = '" & txt_Produto.Text & "'" & Get_Materiais_Codigo_Identificacao(txt_Produto.Text, False, False) & ") " &
 								"AND (CD_FILIAL = " & frm_Fracionamento.ed_Filial.Text & ") AND (X_ATIVO = 1) " &
 								"AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "'" &
-								" OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%'" &
-								" OR CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+								" OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "'" &
+								" OR CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
 
 							Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, 0, Rst, vSQL)
 
@@ -154,8 +154,8 @@ Partial Public Class frm_Fracionamento_Entrada
 								"(CD_MATERIAL = " & txt_Produto.Text & " OR CD_CODBARRA = '" & txt_Produto.Text & "' OR CD_IDENTIFICACAO = '" & txt_Produto.Text & "'" & Get_Materiais_Codigo_Identificacao(txt_Produto.Text, False, False) & ") " &
 								"AND (CD_FILIAL = " & frm_Fracionamento.ed_Filial.Text & ") AND (X_ATIVO = 1) " &
 								"AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "'" &
-								" OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%'" &
-								" OR CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')", "", "")
+								" OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "'" &
+								" OR CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')", "", "")
 
 						End If
 
@@ -207,8 +207,8 @@ Partial Public Class frm_Fracionamento_Entrada
 								"(CD_MATERIAL = " & txt_Produto.Text & " OR CD_CODBARRA = '" & txt_Produto.Text & "' OR CD_IDENTIFICACAO = '" & txt_Produto.Text & "'" & Get_Materiais_Codigo_Identificacao(txt_Produto.Text, False, False) & ") " &
 								"AND (CD_FILIAL = " & frm_Fracionamento.ed_Filial.Text & ") AND (X_ATIVO = 1) " &
 								"AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "'" &
-								" OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%'" &
-								" OR CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')", "", "")
+								" OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "'" &
+								" OR CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')", "", "")
 				End If
 
 

@@ -57,7 +57,7 @@ Partial Public Class frm_Importa_Dados_Ultimos_Lancamentos
                           "WHERE (X_SERVICO = 0) AND " &
                           "(CD_MATERIAL = " & txt_Produto.Text & ") AND " &
                           "(X_ATIVO = 1) AND " &
-                          "(CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%' OR CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+                          "(CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
 
                     Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name,
                                          Me.Name, 0, rst, cmd)

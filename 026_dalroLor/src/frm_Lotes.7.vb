@@ -87,7 +87,7 @@ Partial Public Class frm_Lotes
 
                     Sql = "SELECT CD_SUBGRUPO, DS_SUBGRUPO, DS_MATERIAL FROM DBO.SEL_MATERIAIS WHERE (CD_MATERIAL = " & txt_Produto.Text &
                           " OR CD_CODBARRA = '" & txt_Produto.Text & "') AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "'" &
-                          " OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%' OR CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+                          " OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
 
                     Try
                         Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rst, Sql)

@@ -47,8 +47,8 @@ Partial Public Class frm_Materiais_Conferencia_Estoque
                                  "(X_ATIVO = 1) AND " & _
                                   "(CD_FILIAL_MATERIAL IS NULL OR " & _
                                    "CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR " & _
-                                   "CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%' OR " & _
-                                   "CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+                                   "CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "' OR " & _
+                                   "CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
 
             Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst_Pesquisa, Sql_Pesquisa)
             Sql_Pesquisa = String.Empty
@@ -76,8 +76,8 @@ Partial Public Class frm_Materiais_Conferencia_Estoque
                                   "(X_ATIVO = 1) AND " & _
                                    "(CD_FILIAL_MATERIAL IS NULL OR " & _
                                     "CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR " & _
-                                    "CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%' OR " & _
-                                    "CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+                                    "CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "' OR " & _
+                                    "CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
 
                     Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst_Pesquisa, Sql_Pesquisa)
                     Sql_Pesquisa = String.Empty

@@ -275,7 +275,7 @@ Partial Public Class frm_Materiais_Contagem_Estoque_Itens
                     End If
                 End With
 
-                Sql = "SELECT CD_MATERIAL, DS_MATERIAL FROM DBO.TBL_MATERIAIS WHERE (CD_MATERIAL = " & IIf(IsNumeric(strNome1), strNome1, "NULL") & " OR CD_CODBARRA = '" & Replace(strNome1, "'", "''") & "' OR CD_IDENTIFICACAO = '" & Replace(strNome1, "'", "''") & "'" & Get_Materiais_Codigo_Identificacao(strNome1, False, False) & ") AND (X_ATIVO = 1) AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%' OR CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+                Sql = "SELECT CD_MATERIAL, DS_MATERIAL FROM DBO.TBL_MATERIAIS WHERE (CD_MATERIAL = " & IIf(IsNumeric(strNome1), strNome1, "NULL") & " OR CD_CODBARRA = '" & Replace(strNome1, "'", "''") & "' OR CD_IDENTIFICACAO = '" & Replace(strNome1, "'", "''") & "'" & Get_Materiais_Codigo_Identificacao(strNome1, False, False) & ") AND (X_ATIVO = 1) AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
                 Call Abrir_RecordSet(MethodInfo.GetCurrentMethod.Name, Me.Name, 0, fs, Sql)
                 Sql = String.Empty
 

@@ -243,8 +243,8 @@ Partial Public Class frm_Materiais_Contagem_Estoque_Itens
                       "(CD_MATERIAL = " & txt_Produto.Text & " OR CD_CODBARRA = '" & txt_Produto.Text & "') AND (X_ATIVO = 1) AND " &
                       "(CD_FILIAL_MATERIAL IS NULL OR " &
                       "CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR " &
-                      "CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%' OR " &
-                      "CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+                      "CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "' OR " &
+                      "CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
             Do While True
                Try
                   Rst_Pesquisa.Open(Comando, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockReadOnly, -1)
@@ -262,8 +262,8 @@ Partial Public Class frm_Materiais_Contagem_Estoque_Itens
                             "(CD_MATERIAL = " & txt_Produto.Text & " OR CD_CODBARRA = '" & txt_Produto.Text & "' OR CD_IDENTIFICACAO = '" & txt_Produto.Text & "'" & Get_Materiais_Codigo_Identificacao(txt_Produto.Text, False, False) & ") AND " &
                             "(CD_FILIAL_MATERIAL IS NULL OR " &
                             "CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR " &
-                            "CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%' OR " &
-                            "CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+                            "CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "' OR " &
+                            "CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
                   Do While True
                      Try
                         Rst_Pesquisa.Open(Comando, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockReadOnly, -1)

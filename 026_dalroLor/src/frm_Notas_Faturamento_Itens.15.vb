@@ -97,8 +97,8 @@ Partial Public Class frm_Notas_Faturamento_Itens
                                         "WHERE  (X_SERVICO = 0) AND (CD_TIPO_ITEM <> '07') AND (X_ATIVO = 1) " & _
                                         "AND    (CD_FILIAL_MATERIAL IS NULL OR " & _
                                                "CD_FILIAL_MATERIAL = '{0}' OR " & _
-                                               "CD_FILIAL_MATERIAL LIKE '%;{1}%' OR " & _
-                                               "CD_FILIAL_MATERIAL LIKE '%{2};%')"
+                                               "CD_FILIAL_MATERIAL LIKE '%;{1}' OR " & _
+                                               "CD_FILIAL_MATERIAL LIKE '{2};%' OR CD_FILIAL_MATERIAL LIKE '%;{2};%')"
 
                 ' The same branch code fills all three placeholders.
                 Sql = String.Format(Sql, Variaveis.Codigo_Filial, Variaveis.Codigo_Filial, Variaveis.Codigo_Filial)

@@ -152,7 +152,7 @@ Sair:
                     Sql = "SELECT CD_MATERIAL, DS_MATERIAL AS DS_SERVICO, CD_CENTRO_CUSTO_SAIDA, CD_CONTA_GERENCIAL_SAIDA, DS_ABREVIATURA, NR_PERCENTUAL_COMISSAO, VL_VENDA, DS_OBS, NR_PERCENTUAL_RED_ISS, PR_IRRF, X_CALCULA_METRO_CUBICO, X_CALCULA_METRO_QUADRADO " & _
                           "FROM DBO.SEL_MATERIAIS " & _
                           "WHERE CD_MATERIAL > 0 " & IIf(Not Variaveis.X_Controlar_Estoque_Servicos, "AND X_SERVICO = 1", "") & " AND CD_MATERIAL = " & Me.txt_Servico.Text & " " & _
-                            "AND (X_ATIVO = 1) AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%' OR CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+                            "AND (X_ATIVO = 1) AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
 
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Tb_Servico, Sql)
                     Sql = ""

@@ -31,7 +31,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                             "ISNULL(X_EXIBIR_OBSERVACAO_RENASEM, 0) AS X_EXIBIR_OBSERVACAO_RENASEM, X_CALCULA_METRO_CUBICO, X_CALCULA_METRO_QUADRADO, X_CALCULA_METRO_LINEAR, X_CALCULA_QUANTIDADE_PESO, VL_VENDA_DOIS, " &
                             "CD_TIPO_ITEM, NR_PERCENTUAL_IMPOSTO_SELETIVO, NR_PERCENTUAL_COMPRA_GOVERNAMENTAL FROM DBO.SEL_MATERIAIS WHERE " &
                             "(X_SERVICO = 0) AND (CD_TIPO_ITEM <> '07') AND (X_ATIVO = 1) AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '{0}' " &
-                            "OR CD_FILIAL_MATERIAL LIKE '%;{1}%' OR CD_FILIAL_MATERIAL LIKE '%{2};%')"
+                            "OR CD_FILIAL_MATERIAL LIKE '%;{1}' OR CD_FILIAL_MATERIAL LIKE '{2};%' OR CD_FILIAL_MATERIAL LIKE '%;{2};%')"
             titulo = String.Format(titulo, Codigo_Filial, Codigo_Filial, Codigo_Filial)
             Dim codigo As String = Me.txt_Produto.Text
             Dim produtos As List(Of Produto) = New List(Of Produto)

@@ -842,8 +842,8 @@ Public Class frm_Orcamentos_Conferencia_Entrega
 
                 ' A material is visible to this branch when it has no branch list, when the list
                 ' equals the branch, or when the branch appears in a semicolon list. Example: with
-                ' "2;3", branch 2 matches '%2;%' and branch 3 matches '%;3%'.
-                Sql = "SELECT CD_MATERIAL, DS_MATERIAL, NR_INDICE_CALCULO_QUANTIDADE_PESO FROM DBO.SEL_MATERIAIS WHERE (CD_MATERIAL = " & Cd_Material_Literal & " OR CD_CODBARRA = '" & Ds_Codigo_Literal & "' OR CD_IDENTIFICACAO = '" & Ds_Codigo_Literal & "') AND (X_ATIVO = 1) AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%' OR CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+                ' "2;3", branch 2 matches '2;%' and branch 3 matches '%;3'.
+                Sql = "SELECT CD_MATERIAL, DS_MATERIAL, NR_INDICE_CALCULO_QUANTIDADE_PESO FROM DBO.SEL_MATERIAIS WHERE (CD_MATERIAL = " & Cd_Material_Literal & " OR CD_CODBARRA = '" & Ds_Codigo_Literal & "' OR CD_IDENTIFICACAO = '" & Ds_Codigo_Literal & "') AND (X_ATIVO = 1) AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
 
                 Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, TbConsulta, Sql)
 
@@ -855,7 +855,7 @@ Public Class frm_Orcamentos_Conferencia_Entrega
                     If TbConsulta.RecordCount = 0 Then
                         If TbConsulta.State = 1 Then TbConsulta.Close()
 
-                        Sql = "SELECT CD_MATERIAL, DS_MATERIAL, NR_INDICE_CALCULO_QUANTIDADE_PESO FROM DBO.SEL_MATERIAIS WHERE (CD_MATERIAL = " & Cd_Material_Literal & " OR CD_CODBARRA = '" & Ds_Codigo_Literal & "' OR CD_IDENTIFICACAO = '" & Ds_Codigo_Literal & "'" & Get_Materiais_Codigo_Identificacao(txt_Produto.Text, False, False) & ") AND (X_ATIVO = 1) AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%' OR CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+                        Sql = "SELECT CD_MATERIAL, DS_MATERIAL, NR_INDICE_CALCULO_QUANTIDADE_PESO FROM DBO.SEL_MATERIAIS WHERE (CD_MATERIAL = " & Cd_Material_Literal & " OR CD_CODBARRA = '" & Ds_Codigo_Literal & "' OR CD_IDENTIFICACAO = '" & Ds_Codigo_Literal & "'" & Get_Materiais_Codigo_Identificacao(txt_Produto.Text, False, False) & ") AND (X_ATIVO = 1) AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
 
                         Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, TbConsulta, Sql)
 

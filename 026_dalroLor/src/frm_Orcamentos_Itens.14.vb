@@ -67,7 +67,7 @@ Partial Public Class frm_Orcamentos_Itens
                                               "FROM DBO.SEL_MATERIAIS " &
                                               "WHERE (X_SERVICO = 0) " &
                                               "AND (X_ATIVO = 1) " &
-                                              "AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '{0}' OR CD_FILIAL_MATERIAL LIKE '%;{1}%' OR CD_FILIAL_MATERIAL LIKE '%{2};%')",
+                                              "AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '{0}' OR CD_FILIAL_MATERIAL LIKE '%;{1}' OR CD_FILIAL_MATERIAL LIKE '{2};%' OR CD_FILIAL_MATERIAL LIKE '%;{2};%')",
                                               Codigo_Filial,
                                               Codigo_Filial,
                                               Codigo_Filial)

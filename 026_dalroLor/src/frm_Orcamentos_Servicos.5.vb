@@ -220,8 +220,8 @@ Partial Public Class frm_Orcamentos_Servicos
                          " AND CD_MATERIAL = " & CLng(txt_Servico.Text) &
                          " AND (X_ATIVO = 1)" &
                          " AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & CStr(Codigo_Filial).Replace("'", "''") & "'" &
-                         " OR CD_FILIAL_MATERIAL LIKE '%;" & CStr(Codigo_Filial).Replace("'", "''") & "%'" &
-                         " OR CD_FILIAL_MATERIAL LIKE '%" & CStr(Codigo_Filial).Replace("'", "''") & ";%')"
+                         " OR CD_FILIAL_MATERIAL LIKE '%;" & CStr(Codigo_Filial).Replace("'", "''") & "'" &
+                         " OR CD_FILIAL_MATERIAL LIKE '" & CStr(Codigo_Filial).Replace("'", "''") & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & CStr(Codigo_Filial).Replace("'", "''") & ";%')"
 
                 Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, Tb_Pesquisa, Cmd)
                 Cmd = ""

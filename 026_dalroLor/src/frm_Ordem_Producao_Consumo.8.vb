@@ -42,7 +42,7 @@ Partial Public Class frm_Ordem_Producao_Consumo
 
                     X_Select = "SELECT CD_MATERIAL, DS_MATERIAL, DS_ABREVIATURA " &
                                "FROM DBO.SEL_MATERIAIS " &
-                               "WHERE (CD_MATERIAL = " & txt_Produto.Text & " OR CD_CODBARRA = '" & txt_Produto.Text & "' OR CD_IDENTIFICACAO = '" & txt_Produto.Text & "') AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%' OR CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+                               "WHERE (CD_MATERIAL = " & txt_Produto.Text & " OR CD_CODBARRA = '" & txt_Produto.Text & "' OR CD_IDENTIFICACAO = '" & txt_Produto.Text & "') AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
 
                     Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Name, 0, X_RecordSet, X_Select)
                     X_Select = String.Empty
@@ -54,7 +54,7 @@ Partial Public Class frm_Ordem_Producao_Consumo
                         End If
                         X_Select = "SELECT CD_MATERIAL, DS_MATERIAL, DS_ABREVIATURA " &
                                    "FROM DBO.SEL_MATERIAIS " &
-                                   "WHERE (CD_MATERIAL = " & txt_Produto.Text & " OR CD_CODBARRA = '" & txt_Produto.Text & "' OR CD_IDENTIFICACAO = '" & txt_Produto.Text & "'" & Get_Materiais_Codigo_Identificacao(txt_Produto.Text, False, False) & ") AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%' OR CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+                                   "WHERE (CD_MATERIAL = " & txt_Produto.Text & " OR CD_CODBARRA = '" & txt_Produto.Text & "' OR CD_IDENTIFICACAO = '" & txt_Produto.Text & "'" & Get_Materiais_Codigo_Identificacao(txt_Produto.Text, False, False) & ") AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
 
                         Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Name, 0, X_RecordSet, X_Select)
                         X_Select = String.Empty
@@ -177,7 +177,7 @@ Partial Public Class frm_Ordem_Producao_Consumo
 
                     X_Select = "SELECT CD_MATERIAL, DS_MATERIAL, DS_ABREVIATURA " &
                                "FROM DBO.SEL_MATERIAIS " &
-                               "WHERE (CD_MATERIAL = " & txt_Produto_Substituto.Text & " OR CD_CODBARRA = '" & txt_Produto_Substituto.Text & "' OR CD_IDENTIFICACAO = '" & txt_Produto_Substituto.Text & "') AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%' OR CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+                               "WHERE (CD_MATERIAL = " & txt_Produto_Substituto.Text & " OR CD_CODBARRA = '" & txt_Produto_Substituto.Text & "' OR CD_IDENTIFICACAO = '" & txt_Produto_Substituto.Text & "') AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
 
                     Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Name, 0, X_RecordSet, X_Select)
                     X_Select = String.Empty
@@ -189,7 +189,7 @@ Partial Public Class frm_Ordem_Producao_Consumo
                         End If
                         X_Select = "SELECT CD_MATERIAL, DS_MATERIAL, DS_ABREVIATURA " &
                                    "FROM DBO.SEL_MATERIAIS " &
-                                   "WHERE (CD_MATERIAL = " & txt_Produto_Substituto.Text & " OR CD_CODBARRA = '" & txt_Produto_Substituto.Text & "' OR CD_IDENTIFICACAO = '" & txt_Produto_Substituto.Text & "'" & Get_Materiais_Codigo_Identificacao(txt_Produto_Substituto.Text, False, False) & ") AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%' OR CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+                                   "WHERE (CD_MATERIAL = " & txt_Produto_Substituto.Text & " OR CD_CODBARRA = '" & txt_Produto_Substituto.Text & "' OR CD_IDENTIFICACAO = '" & txt_Produto_Substituto.Text & "'" & Get_Materiais_Codigo_Identificacao(txt_Produto_Substituto.Text, False, False) & ") AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
 
                         Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Name, 0, X_RecordSet, X_Select)
                         X_Select = String.Empty

@@ -428,8 +428,8 @@ Partial Public Class frm_Ordem_Producao_Terceiros_Consumo
                                 " OR CD_IDENTIFICACAO = '" & txt_Produto.Text & "')" & _
                                 " AND (CD_FILIAL_MATERIAL IS NULL" & _
                                 " OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "'" & _
-                                " OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%'" & _
-                                " OR CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+                                " OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "'" & _
+                                " OR CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
 
                     Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst, _Sql)
                     _Sql = String.Empty
@@ -447,8 +447,8 @@ Partial Public Class frm_Ordem_Producao_Terceiros_Consumo
                                       Get_Materiais_Codigo_Identificacao(txt_Produto.Text, False, False) & ")" & _
                                 " AND (CD_FILIAL_MATERIAL IS NULL" & _
                                 " OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "'" & _
-                                " OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%'" & _
-                                " OR CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+                                " OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "'" & _
+                                " OR CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
 
 
                         Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst, _Sql)

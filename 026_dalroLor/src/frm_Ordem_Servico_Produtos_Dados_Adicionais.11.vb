@@ -321,7 +321,7 @@ Partial Public Class frm_Ordem_Servico_Produtos_Dados_Adicionais
 
                     rSql = "SELECT CD_MATERIAL, DS_MATERIAL FROM DBO.SEL_MATERIAIS WHERE (CD_MATERIAL = " & Me.txt_Desenho_Preparacao_Banda.Text &
                            " OR CD_CODBARRA = '" & Me.txt_Desenho_Preparacao_Banda.Text & "') AND (X_ATIVO = 1) AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial &
-                           "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%' OR CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+                           "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
 
                     Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rGrade, rSql)
                     rSql = String.Empty
@@ -424,7 +424,7 @@ Partial Public Class frm_Ordem_Servico_Produtos_Dados_Adicionais
 
                     rSql = "SELECT CD_MATERIAL, DS_MATERIAL FROM DBO.SEL_MATERIAIS WHERE (CD_MATERIAL = " & Me.txt_Coxim_Preparacao_Banda.Text &
                            " OR CD_CODBARRA = '" & Me.txt_Coxim_Preparacao_Banda.Text & "') AND (X_ATIVO = 1) AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial &
-                           "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%' OR CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+                           "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
 
                     Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rGrade, rSql)
                     rSql = String.Empty

@@ -250,8 +250,8 @@ Partial Public Class frm_Ordem_Servico_Produtos_Servicos
                     & " WHERE (X_SERVICO = 1) AND (CD_MATERIAL = " & txt_Produto.Text & " OR CD_CODBARRA = '" & txt_Produto.Text & "' OR CD_IDENTIFICACAO = '" & txt_Produto.Text & "')" _
                     & " AND (X_ATIVO = 1)" _
                     & " AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & (Variaveis.Codigo_Filial) & "'" _
-                    & " OR CD_FILIAL_MATERIAL LIKE '%;" & (Variaveis.Codigo_Filial) & "%'" _
-                    & " OR CD_FILIAL_MATERIAL LIKE '%" & (Variaveis.Codigo_Filial) & ";%')"
+                    & " OR CD_FILIAL_MATERIAL LIKE '%;" & (Variaveis.Codigo_Filial) & "'" _
+                    & " OR CD_FILIAL_MATERIAL LIKE '" & (Variaveis.Codigo_Filial) & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & (Variaveis.Codigo_Filial) & ";%')"
 
                 Call Procedures.Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, 0, Rst_Pesquisa, st_Sql)
 
@@ -271,8 +271,8 @@ Partial Public Class frm_Ordem_Servico_Produtos_Servicos
                             & " WHERE (X_SERVICO = 0) AND (CD_MATERIAL = " & txt_Produto.Text & " OR CD_CODBARRA = '" & txt_Produto.Text & "' OR CD_IDENTIFICACAO = '" & txt_Produto.Text & "'" & Funcoes.Get_Materiais_Codigo_Identificacao(txt_Produto.Text, False, False) & ")" _
                             & " AND (X_ATIVO = 1)" _
                             & " AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & (Variaveis.Codigo_Filial) & "'" _
-                            & " OR CD_FILIAL_MATERIAL LIKE '%;" & (Variaveis.Codigo_Filial) & "%'" _
-                            & " OR CD_FILIAL_MATERIAL LIKE '%" & (Variaveis.Codigo_Filial) & ";%')"
+                            & " OR CD_FILIAL_MATERIAL LIKE '%;" & (Variaveis.Codigo_Filial) & "'" _
+                            & " OR CD_FILIAL_MATERIAL LIKE '" & (Variaveis.Codigo_Filial) & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & (Variaveis.Codigo_Filial) & ";%')"
 
                         Call Procedures.Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, 0, Rst_Pesquisa, st_Sql)
 

@@ -29,15 +29,15 @@ Partial Public Class frm_Outras_Notas_Servicos
 
                     ' A service matches the branch when CD_FILIAL_MATERIAL is null (any branch),
                     ' equals Codigo_Filial, or lists it in a semicolon-separated value. For
-                    ' example, with branch 02, "01;02" matches through '%;02%' and "02;05" matches
-                    ' through '%02;%'.
+                    ' example, with branch 02, "01;02" matches through '%;02' and "02;05" matches
+                    ' through '02;%'.
                     SQL_TbMascara_Produto = "SELECT CD_MATERIAL, DS_MATERIAL AS DS_SERVICO, VL_VENDA, DS_ABREVIATURA, DS_OBS, X_CALCULA_METRO_QUADRADO, X_CALCULA_METRO_CUBICO " &
                                             "FROM DBO.SEL_MATERIAIS WHERE X_SERVICO = 1 " &
                                             "AND CD_MATERIAL = " & Codigo_Numerico(txt_Servico.Text) & " " &
                                             "AND (X_ATIVO = 1) AND (CD_FILIAL_MATERIAL IS NULL OR " &
                                             "CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR " &
-                                            "CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%' OR " &
-                                            "CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+                                            "CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "' OR " &
+                                            "CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
 
                     Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbMascara_Produto, SQL_TbMascara_Produto)
                     SQL_TbMascara_Produto = ""

@@ -132,7 +132,7 @@ Partial Public Class frm_Pedidos_Balcao
                                              "FROM DBO.SEL_MATERIAIS " +
                                              "WHERE (CD_TIPO_ITEM <> '07') " +
                                              "AND (X_ATIVO = 1) " +
-                                             "AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '{0}' OR CD_FILIAL_MATERIAL LIKE '%;{1}%' OR CD_FILIAL_MATERIAL LIKE '%{2};%')",
+                                             "AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '{0}' OR CD_FILIAL_MATERIAL LIKE '%;{1}' OR CD_FILIAL_MATERIAL LIKE '{2};%' OR CD_FILIAL_MATERIAL LIKE '%;{2};%')",
                                              Codigo_Filial, Codigo_Filial, Codigo_Filial)
 
                 Dim _rs_Materiais As ADODB.Recordset = Nothing

@@ -906,7 +906,7 @@ Public Class frm_Pedidos_Conferencia_Entrega
         sql.AppendLine($"WHERE ({If(produtoEhNumero, $"CD_MATERIAL = {txt_Produto.Text} OR ", "")} CD_CODBARRA = '{produtoSql}' ")
         sql.AppendLine($"OR CD_IDENTIFICACAO = '{produtoSql}' {If(consultaInicial, "", Get_Materiais_Codigo_Identificacao(txt_Produto.Text))})")
         sql.AppendLine("AND (X_ATIVO = 1)")
-        sql.AppendLine($"AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '{Codigo_Filial}' OR CD_FILIAL_MATERIAL LIKE '%;{Codigo_Filial}%' OR CD_FILIAL_MATERIAL LIKE '%{Codigo_Filial};%')")
+        sql.AppendLine($"AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '{Codigo_Filial}' OR CD_FILIAL_MATERIAL LIKE '%;{Codigo_Filial}' OR CD_FILIAL_MATERIAL LIKE '{Codigo_Filial};%' OR CD_FILIAL_MATERIAL LIKE '%;{Codigo_Filial};%')")
 
         Return sql.ToString()
     End Function

@@ -200,7 +200,7 @@ Partial Public Class frm_Pedidos_Servicos
                 cmdServico.CursorLocation = ADODB.CursorLocationEnum.adUseClient
                 ' A null CD_FILIAL_MATERIAL makes the service available to every branch. Otherwise
                 ' it holds one branch code or a list separated by semicolons; for example, "2;5"
-                ' matches branch 5 through '%;5%'.
+                ' matches branch 5 through '%;5'.
                 st_SqlServico = "SELECT" & _
                                 "  CD_MATERIAL" & _
                                 ", DS_MATERIAL AS DS_SERVICO" & _
@@ -212,7 +212,7 @@ Partial Public Class frm_Pedidos_Servicos
                                 ", NR_ALTURA_MINIMA" & _
                                 ", NR_LARGURA_MINIMA" & _
                                 ", NR_METRO_QUADRADO_MINIMO" & _
-                                " FROM DBO.SEL_MATERIAIS WHERE X_SERVICO = 1 AND CD_MATERIAL = " & CLng(Me.txt_Servico.Text) & " AND (X_ATIVO = 1) AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%' OR CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+                                " FROM DBO.SEL_MATERIAIS WHERE X_SERVICO = 1 AND CD_MATERIAL = " & CLng(Me.txt_Servico.Text) & " AND (X_ATIVO = 1) AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
                 Abrir_RecordSet(GetCurrentMethod().Name, Me.Name, 0, TbServico, st_SqlServico)
                 st_SqlServico = String.Empty
 

@@ -28,8 +28,8 @@ Partial Public Class frm_Pedidos_Troca_Item
                            "WHERE X_SERVICO = 0 AND (CD_MATERIAL = " & txt_Produto.Text & " OR CD_CODBARRA = '" & txt_Produto.Text & "' OR CD_IDENTIFICACAO = '" & txt_Produto.Text & "') " +
                                 "AND (CD_TIPO_ITEM <> '07') AND (X_ATIVO = 1) " +
                                 "AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR " +
-                                "CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%' OR " +
-                                "CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+                                "CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "' OR " +
+                                "CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
 
                     Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rs, sSQL)
 
@@ -50,8 +50,8 @@ Partial Public Class frm_Pedidos_Troca_Item
                                "WHERE X_SERVICO = 0 AND (CD_MATERIAL = " & txt_Produto.Text & " OR CD_CODBARRA = '" & txt_Produto.Text & "' OR CD_IDENTIFICACAO = '" & txt_Produto.Text & "'" & Funcoes.Get_Materiais_Codigo_Identificacao(txt_Produto.Text, False, False) & ") " +
                                     "AND (CD_TIPO_ITEM <> '07') AND (X_ATIVO = 1) " +
                                     "AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR " +
-                                    "CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%' OR " +
-                                    "CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+                                    "CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "' OR " +
+                                    "CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
 
                             Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rs, sSQL)
 

@@ -367,7 +367,7 @@ Partial Public Class frm_Pre_Venda_Itens
             ' 002 - Montando query com parametros para pesquisa de codigo de identificacao vinculado
             ls_SQL = String.Format("SELECT CD_MATERIAL, IM_FOTO, DS_MATERIAL, X_LEMBRETE_VENDA_OBS, DS_OBS, DS_ABREVIATURA, VL_VENDA, VL_VENDA_DOIS FROM DBO.SEL_MATERIAIS " &
                                    "WHERE (X_SERVICO = 0) AND (X_ATIVO = 1) " &
-                                   "AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '{0}' OR CD_FILIAL_MATERIAL LIKE '%;{1}%' OR CD_FILIAL_MATERIAL LIKE '%{2};%')", Variaveis.Codigo_Filial, Variaveis.Codigo_Filial, Variaveis.Codigo_Filial)
+                                   "AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '{0}' OR CD_FILIAL_MATERIAL LIKE '%;{1}' OR CD_FILIAL_MATERIAL LIKE '{2};%' OR CD_FILIAL_MATERIAL LIKE '%;{2};%')", Variaveis.Codigo_Filial, Variaveis.Codigo_Filial, Variaveis.Codigo_Filial)
 
             Dim ls_NrQuantidade As Object = If(IsCodigoBalanca(txt_Produto.Text), txt_Produto.Text, 0)
             Try

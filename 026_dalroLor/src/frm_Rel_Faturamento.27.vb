@@ -172,12 +172,12 @@ Partial Public Class frm_Rel_Faturamento
                     ' materials data. Only active materials pass. A material with no
                     ' CD_FILIAL_MATERIAL is valid for every branch. Otherwise it must name
                     ' Codigo_Filial exactly or inside a ';'-separated list. With Codigo_Filial
-                    ' "5", the value "5" matches the exact test, "2;5" matches '%;5%' and "5;8"
-                    ' matches '%5;%'.
+                    ' "5", the value "5" matches the exact test, "2;5" matches '%;5' and "5;8"
+                    ' matches '5;%'.
                     SQL = "SELECT DS_MATERIAL FROM DBO.SEL_MATERIAIS " & _
                           "WHERE (X_SERVICO = 0) AND (CD_MATERIAL = " & txt_Produto.Text & ") AND (X_ATIVO = 1)" &
                           " AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial &
-                          "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%' OR CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+                          "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
 
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Name, 0, Tabela, SQL)
                     SQL = String.Empty

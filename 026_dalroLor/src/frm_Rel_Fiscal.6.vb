@@ -658,13 +658,13 @@ Partial Public Class frm_Rel_Fiscal
                     ' The material must be active and belong to the current branch. A null branch
                     ' list means any branch. Otherwise the column holds one code or a
                     ' semicolon-separated list. With Codigo_Filial = 3, the values "3", "1;3" (by
-                    ' '%;3%') and "3;5" (by '%3;%') all match.
+                    ' '%;3') and "3;5" (by '3;%') all match.
                     SQL = "SELECT DS_MATERIAL " &
                           "FROM DBO.SEL_MATERIAIS " &
                           "WHERE " &
                           "(CD_MATERIAL = " & txt_Produto.Text & ") " &
                           "AND (X_ATIVO = 1) " &
-                          "AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "%' OR CD_FILIAL_MATERIAL LIKE '%" & Codigo_Filial & ";%')"
+                          "AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
 
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, RecordPesq, SQL)
 

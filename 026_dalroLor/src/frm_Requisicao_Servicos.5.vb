@@ -51,10 +51,10 @@ Partial Public Class frm_Requisicao_Servicos
 
                     ' A service is accepted when it has no filial, when its filial equals this
                     ' one, or when this filial code appears next to a semicolon. For a
-                    ' CD_FILIAL_MATERIAL of '1;3' and filial 3, the '%;3%' pattern matches.
+                    ' CD_FILIAL_MATERIAL of '1;3' and filial 3, the '%;3' pattern matches.
                     Ssql = "SELECT CD_MATERIAL, DS_MATERIAL AS DS_SERVICO, DS_ABREVIATURA, VL_VENDA FROM DBO.SEL_MATERIAIS " &
                            "WHERE X_SERVICO = 1 AND CD_MATERIAL = " & Cd_Servico & " AND (X_ATIVO = 1) " &
-                           "AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Cd_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Cd_Filial & "%' OR CD_FILIAL_MATERIAL LIKE '%" & Cd_Filial & ";%')"
+                           "AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Cd_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Cd_Filial & "' OR CD_FILIAL_MATERIAL LIKE '" & Cd_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Cd_Filial & ";%')"
 
                     Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, rc, Ssql)
                     Ssql = String.Empty

@@ -36,9 +36,9 @@ Partial Public Class frm_Tabela_Precos_Itens
                     .CursorLocation = CursorLocationEnum.adUseClient
 
                     If frm_Tabela_Precos.cmb_Utilizar_Servicos.SelectedIndex = 0 Then
-                        Sql = $"SELECT DS_MATERIAL, DS_ABREVIATURA, VL_VENDA, AL_IPI, NR_LUCRO_ESTIMADO, NR_MARGEM_SITUACAO_TRIBUTARIA, VL_CUSTO_FINAL FROM DBO.SEL_MATERIAIS WHERE CD_MATERIAL = {txt_Produto.Text} AND (X_SERVICO = 0) AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '{Variaveis.Codigo_Filial}' OR CD_FILIAL_MATERIAL LIKE '%;{Variaveis.Codigo_Filial}%' OR CD_FILIAL_MATERIAL LIKE '%{Variaveis.Codigo_Filial};%')"
+                        Sql = $"SELECT DS_MATERIAL, DS_ABREVIATURA, VL_VENDA, AL_IPI, NR_LUCRO_ESTIMADO, NR_MARGEM_SITUACAO_TRIBUTARIA, VL_CUSTO_FINAL FROM DBO.SEL_MATERIAIS WHERE CD_MATERIAL = {txt_Produto.Text} AND (X_SERVICO = 0) AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '{Variaveis.Codigo_Filial}' OR CD_FILIAL_MATERIAL LIKE '%;{Variaveis.Codigo_Filial}' OR CD_FILIAL_MATERIAL LIKE '{Variaveis.Codigo_Filial};%' OR CD_FILIAL_MATERIAL LIKE '%;{Variaveis.Codigo_Filial};%')"
                     Else
-                        Sql = $"SELECT DS_MATERIAL, DS_ABREVIATURA, VL_VENDA, AL_IPI, NR_LUCRO_ESTIMADO, NR_MARGEM_SITUACAO_TRIBUTARIA, VL_CUSTO_FINAL FROM DBO.SEL_MATERIAIS WHERE CD_MATERIAL = {txt_Produto.Text} AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '{Variaveis.Codigo_Filial}' OR CD_FILIAL_MATERIAL LIKE '%;{Variaveis.Codigo_Filial}%' OR CD_FILIAL_MATERIAL LIKE '%{Variaveis.Codigo_Filial};%')"
+                        Sql = $"SELECT DS_MATERIAL, DS_ABREVIATURA, VL_VENDA, AL_IPI, NR_LUCRO_ESTIMADO, NR_MARGEM_SITUACAO_TRIBUTARIA, VL_CUSTO_FINAL FROM DBO.SEL_MATERIAIS WHERE CD_MATERIAL = {txt_Produto.Text} AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '{Variaveis.Codigo_Filial}' OR CD_FILIAL_MATERIAL LIKE '%;{Variaveis.Codigo_Filial}' OR CD_FILIAL_MATERIAL LIKE '{Variaveis.Codigo_Filial};%' OR CD_FILIAL_MATERIAL LIKE '%;{Variaveis.Codigo_Filial};%')"
                     End If
 
                     Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, , Rc, Sql)
