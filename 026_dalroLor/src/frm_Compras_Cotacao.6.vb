@@ -175,7 +175,7 @@ Partial Public Class frm_Compras_Cotacao
             Call Formata_Campos()
             frm_Principal.st_Status.Text = "Aguarde... Buscando Cotação da Moeda."
             System.Windows.Forms.Application.DoEvents()
-            If Busca_Count("TBL_FINANCEIRO_MOEDAS_COTACAO", "CD_MOEDA = " & (txt_Moeda.Text) & "") > 0 Then
+            If Busca_Count("TBL_FINANCEIRO_MOEDAS_COTACAO", "VL_COTACAO > 0 AND CD_MOEDA = " & (txt_Moeda.Text) & "") > 0 Then
                 txt_VlCotacao.Text = Busca_Campo_Tabela(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, "VL_COTACAO", "TBL_FINANCEIRO_MOEDAS_COTACAO", "VL_COTACAO > 0 AND CD_MOEDA = " & txt_Moeda.Text, "TOP 1 VL_COTACAO", " ORDER BY DT_COTACAO DESC ")
             Else
                 txt_VlCotacao.Text = 1

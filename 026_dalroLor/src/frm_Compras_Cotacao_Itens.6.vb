@@ -347,7 +347,7 @@ Partial Public Class frm_Compras_Cotacao_Itens
             st_Status.Text = "Aguarde... Buscando Cotação da Moeda."
             Application.DoEvents()
 
-            If Busca_Count("TBL_FINANCEIRO_MOEDAS_COTACAO", "CD_MOEDA = " & frm_Compras_Cotacao.txt_Moeda.Text & " ") > 0 Then
+            If Busca_Count("TBL_FINANCEIRO_MOEDAS_COTACAO", "VL_COTACAO > 0 AND CD_MOEDA = " & frm_Compras_Cotacao.txt_Moeda.Text & " ") > 0 Then
                 dgv_Detalhamento.Columns(5).Visible = True
                 dgv_Detalhamento.Columns(7).Visible = True
                 ' Only positive rates count, and the most recent DT_COTACAO wins.

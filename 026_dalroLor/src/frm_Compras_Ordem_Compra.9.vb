@@ -111,10 +111,10 @@ Partial Public Class frm_Compras_Ordem_Compra
             Call Formata_Campos()
             frm_Principal.st_Status.Text = "Aguarde... Buscando Cotação da Moeda."
             Application.DoEvents()
-            ' The count checks for any quote of the currency, but the lookup takes only positive
-            ' quotes, newest DT_COTACAO first. With quotes of 5.10 and then 5.25, the field gets
-            ' 5.25. A currency with no quotes gets 1.
-            If Busca_Count("TBL_FINANCEIRO_MOEDAS_COTACAO", "CD_MOEDA = " & txt_Moeda.Text & " ") > 0 Then
+            ' The count and the lookup take only positive quotes, newest DT_COTACAO first. With
+            ' quotes of 5.10 and then 5.25, the field gets 5.25. A currency with no positive quote
+            ' gets 1.
+            If Busca_Count("TBL_FINANCEIRO_MOEDAS_COTACAO", "VL_COTACAO > 0 AND CD_MOEDA = " & txt_Moeda.Text & " ") > 0 Then
                 txt_VlCotacao.Text = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, "VL_COTACAO", "TBL_FINANCEIRO_MOEDAS_COTACAO", "VL_COTACAO > 0 AND CD_MOEDA = " & txt_Moeda.Text, "TOP 1 VL_COTACAO", " ORDER BY DT_COTACAO DESC ")
             Else
                 txt_VlCotacao.Text = 1

@@ -362,8 +362,8 @@ Partial Public Class frm_Financeiro_Titulos_APagar
             Application.DoEvents()
 
             ' The issue date only gates the lookup. The quote used is the latest non-zero one by
-            ' DT_COTACAO, whatever the issue date. A currency with no quote rows at all gets 1.
-            If Busca_Count("TBL_FINANCEIRO_MOEDAS_COTACAO", "CD_MOEDA = " & txt_Moeda.Text & "  ") > 0 Then 'TEM COTAÇÃO...
+            ' DT_COTACAO, whatever the issue date. A currency with no positive quote gets 1.
+            If Busca_Count("TBL_FINANCEIRO_MOEDAS_COTACAO", "VL_COTACAO > 0 AND CD_MOEDA = " & txt_Moeda.Text & "  ") > 0 Then 'TEM COTAÇÃO...
                 'FAZ A BUSCA DA COTAÇÃO DA MOEDA MAIS PRÓXIMA...
                 txt_VlCotacao.Text = Busca_Campo_Tabela(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, "VL_COTACAO", "TBL_FINANCEIRO_MOEDAS_COTACAO", "VL_COTACAO > 0 AND CD_MOEDA = " & txt_Moeda.Text, "TOP 1 VL_COTACAO",
                                                         " ORDER BY DT_COTACAO DESC ")

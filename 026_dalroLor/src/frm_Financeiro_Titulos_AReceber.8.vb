@@ -264,9 +264,9 @@ Partial Public Class frm_Financeiro_Titulos_AReceber
 
             ' The rate taken is the most recent positive one by DT_COTACAO. For example, rows of
             ' 5.10 and 5.25 on later dates give 5.25. The emission date only gates this lookup and
-            ' does not pick the rate. A currency with no rate rows at all gets 1, so the foreign
+            ' does not pick the rate. A currency with no positive rate gets 1, so the foreign
             ' value equals the title value.
-            If Busca_Count("TBL_FINANCEIRO_MOEDAS_COTACAO", "CD_MOEDA = " & txt_Moeda.Text & "  ") > 0 Then
+            If Busca_Count("TBL_FINANCEIRO_MOEDAS_COTACAO", "VL_COTACAO > 0 AND CD_MOEDA = " & txt_Moeda.Text & "  ") > 0 Then
 
                 txt_VlCotacao.Text = (Busca_Campo_Tabela(Reflection.MethodInfo.GetCurrentMethod.Name,
                                                          Me.Name,

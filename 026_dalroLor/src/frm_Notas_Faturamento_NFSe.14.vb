@@ -20,9 +20,9 @@ Partial Public Class frm_Notas_Faturamento_NFSe
             ' This lets the status bar repaint before the database call blocks the form.
             Application.DoEvents()
 
-            ' The count includes rows with VL_COTACAO of 0. Only the fetch below filters them out,
-            ' and it takes the newest positive quotation by DT_COTACAO.
-            If Busca_Count("TBL_FINANCEIRO_MOEDAS_COTACAO", "CD_MOEDA = " & txt_Moeda.Text & "  ") > 0 Then
+            ' The count and the fetch below skip rows with VL_COTACAO of 0; the fetch takes the
+            ' newest positive quotation by DT_COTACAO.
+            If Busca_Count("TBL_FINANCEIRO_MOEDAS_COTACAO", "VL_COTACAO > 0 AND CD_MOEDA = " & txt_Moeda.Text & "  ") > 0 Then
                 txt_VlCotacao.Text = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "VL_COTACAO", "TBL_FINANCEIRO_MOEDAS_COTACAO", "VL_COTACAO > 0 AND CD_MOEDA = " & txt_Moeda.Text, "TOP 1 VL_COTACAO", " ORDER BY DT_COTACAO DESC ")
             Else
                 ' With no quotation recorded for the currency, the rate defaults to 1.

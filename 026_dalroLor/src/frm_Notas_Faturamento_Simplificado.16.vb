@@ -258,7 +258,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
 
             If Not IsNumeric(txt_Moeda.Text) Then Exit Sub
 
-            If Busca_Count("TBL_FINANCEIRO_MOEDAS_COTACAO", "CD_MOEDA = " & txt_Moeda.Text & "  ") > 0 Then
+            If Busca_Count("TBL_FINANCEIRO_MOEDAS_COTACAO", "VL_COTACAO > 0 AND CD_MOEDA = " & txt_Moeda.Text & "  ") > 0 Then
                 txt_VlCotacao.Text = Funcoes.Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "VL_COTACAO", "TBL_FINANCEIRO_MOEDAS_COTACAO", "VL_COTACAO > 0 AND CD_MOEDA = " & txt_Moeda.Text, "TOP 1 VL_COTACAO", " ORDER BY DT_COTACAO DESC ")
             Else
                 txt_VlCotacao.Text = CStr(1)

@@ -44,9 +44,9 @@ Partial Public Class frm_Orcamentos
             ' DoEvents lets the status bar repaint before the blocking database call.
             Application.DoEvents()
 
-            ' The count covers any rate for the currency, but the lookup takes only rates above
-            ' zero, choosing the most recent by DT_COTACAO.
-            If Busca_Count("TBL_FINANCEIRO_MOEDAS_COTACAO", "CD_MOEDA = " & Me.txt_Moeda.Text & " ") > 0 Then
+            ' The count and the lookup cover only rates above zero; the lookup takes the most recent
+            ' by DT_COTACAO.
+            If Busca_Count("TBL_FINANCEIRO_MOEDAS_COTACAO", "VL_COTACAO > 0 AND CD_MOEDA = " & Me.txt_Moeda.Text & " ") > 0 Then
                 Me.txt_VlCotacao.Text = Busca_Campo_Tabela(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "VL_COTACAO",
                                                                "TBL_FINANCEIRO_MOEDAS_COTACAO", "VL_COTACAO > 0 AND CD_MOEDA = " & Me.txt_Moeda.Text, "TOP 1 VL_COTACAO",
                                                                " ORDER BY DT_COTACAO DESC ")

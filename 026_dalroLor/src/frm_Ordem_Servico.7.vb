@@ -180,10 +180,10 @@ Partial Public Class frm_Ordem_Servico
             frm_Principal.st_Status.Text = "Aguarde... Buscando Cotação da Moeda."
             Application.DoEvents()
 
-            ' The count includes every quote for the currency, but the read keeps only VL_COTACAO
-            ' > 0. TOP 1 with DT_COTACAO DESC takes the latest positive quote. The emission date
-            ' only gates this call and is not part of the query.
-            If Busca_Count("TBL_FINANCEIRO_MOEDAS_COTACAO", "CD_MOEDA = " & txt_Moeda.Text & " ") > 0 Then
+            ' The count and the read keep only VL_COTACAO > 0. TOP 1 with DT_COTACAO DESC takes the
+            ' latest positive quote. The emission date only gates this call and is not part of the
+            ' query.
+            If Busca_Count("TBL_FINANCEIRO_MOEDAS_COTACAO", "VL_COTACAO > 0 AND CD_MOEDA = " & txt_Moeda.Text & " ") > 0 Then
 
                 txt_VlCotacao.Text = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "VL_COTACAO", "TBL_FINANCEIRO_MOEDAS_COTACAO", "VL_COTACAO > 0 AND CD_MOEDA = " & txt_Moeda.Text, "TOP 1 VL_COTACAO", " ORDER BY DT_COTACAO DESC ")
 

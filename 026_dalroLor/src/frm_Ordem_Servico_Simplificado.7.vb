@@ -113,9 +113,9 @@ Partial Public Class frm_Ordem_Servico_Simplificado
             frm_Principal.st_Status.Text = "Aguarde... Buscando Cotação da Moeda."
             Application.DoEvents()
 
-            ' The count takes any quote for the currency, while the lookup skips zero rates. If
-            ' the result is not numeric, the Formata_Campos call below turns it into 1.
-            If Busca_Count("TBL_FINANCEIRO_MOEDAS_COTACAO", "CD_MOEDA = " + txt_Moeda.Text + " ") > 0 Then
+            ' The count and the lookup skip zero rates. If the result is not numeric, the
+            ' Formata_Campos call below turns it into 1.
+            If Busca_Count("TBL_FINANCEIRO_MOEDAS_COTACAO", "VL_COTACAO > 0 AND CD_MOEDA = " + txt_Moeda.Text + " ") > 0 Then
                 txt_VlCotacao.Text = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Name, "VL_COTACAO", "TBL_FINANCEIRO_MOEDAS_COTACAO", "VL_COTACAO > 0 AND CD_MOEDA = " + txt_Moeda.Text, "TOP 1 VL_COTACAO", " ORDER BY DT_COTACAO DESC ")
             Else
                 txt_VlCotacao.Text = 1

@@ -160,7 +160,7 @@ Partial Public Class frm_Pedidos_Balcao
             frm_Principal.st_Status.Text = "Aguarde... Buscando Cotação da Moeda."
             Application.DoEvents()
             'BUSCA COTACAO
-            If Busca_Count("TBL_FINANCEIRO_MOEDAS_COTACAO", "CD_MOEDA = " & txt_Moeda.Text & "  ") > 0 Then
+            If Busca_Count("TBL_FINANCEIRO_MOEDAS_COTACAO", "VL_COTACAO > 0 AND CD_MOEDA = " & txt_Moeda.Text & "  ") > 0 Then
                 txt_VlCotacao.Text = Busca_Campo_Tabela(System.Reflection.MethodInfo.GetCurrentMethod.Name,
                                                         Me.Name,
                                                         "VL_COTACAO",

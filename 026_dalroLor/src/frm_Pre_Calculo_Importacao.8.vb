@@ -83,7 +83,7 @@ Partial Public Class frm_Pre_Calculo_Importacao
             End If
             frm_Principal.st_Status.Text = "Aguarde... Buscando Cotação da Moeda."
             Application.DoEvents()
-            If Busca_Count("TBL_FINANCEIRO_MOEDAS_COTACAO", "CD_MOEDA = " & Me.txt_Moeda.Text & " ") > 0 Then
+            If Busca_Count("TBL_FINANCEIRO_MOEDAS_COTACAO", "VL_COTACAO > 0 AND CD_MOEDA = " & Me.txt_Moeda.Text & " ") > 0 Then
                 Me.txt_VlCotacao.Text = Busca_Campo_Tabela(MethodBase.GetCurrentMethod.Name, Me.Name, _
                                                            "VL_COTACAO", "TBL_FINANCEIRO_MOEDAS_COTACAO", _
                                                            "VL_COTACAO > 0 AND CD_MOEDA = " & Me.txt_Moeda.Text, "TOP 1 VL_COTACAO", " ORDER BY DT_COTACAO DESC ")
