@@ -186,6 +186,11 @@ Partial Public Class frm_Compras_Ordem_Compra_Itens
 
         If Not txt_PrDesconto.Text = Variaveis.txt_DescCampo Then
             Call Formata_Campos()
+            If txt_PrDesconto.Text > 100 Then
+                MsgBox("Percentual do Desconto não pode ser Maior que o Valor Total",
+                                     MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                txt_PrDesconto.Text = 0
+            End If
             txt_VlDesconto.Text = ed_VlTotal.Text * (txt_PrDesconto.Text / 100)
             Call Formata_Campos()
         End If
@@ -223,7 +228,7 @@ Partial Public Class frm_Compras_Ordem_Compra_Itens
                 Call Formata_Campos()
                 Exit Sub
             Else
-                txt_PrDesconto.Text = txt_VlDesconto.Text / ed_VlTotal.Text * 100
+                txt_PrDesconto.Text = If(CDbl(ed_VlTotal.Text) = 0, 0.0, txt_VlDesconto.Text / ed_VlTotal.Text * 100)
             End If
             Call Formata_Campos()
         End If

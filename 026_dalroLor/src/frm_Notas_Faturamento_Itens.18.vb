@@ -275,7 +275,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
 
             ' The percentage is derived back from the value, e.g. 30.00 off a 200.00 total gives
             ' 15.
-            txt_PrDesconto.Text = CDbl(txt_VlDesconto.Text) / CDbl(ed_VlTotal.Text) * 100
+            txt_PrDesconto.Text = If(CDbl(ed_VlTotal.Text) = 0, 0.0, CDbl(txt_VlDesconto.Text) / CDbl(ed_VlTotal.Text) * 100)
 
             ' The percentage now comes from the value, so any cascade result no longer applies.
             lbl_PrDesconto_Cascata.Text = ""

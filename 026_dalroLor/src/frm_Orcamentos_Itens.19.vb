@@ -536,7 +536,7 @@ Partial Public Class frm_Orcamentos_Itens
                 Valida_VlDesconto_Forma_Pagamento()
             End If
 
-            txt_PrDesconto.Text = CDbl(txt_VlDesconto.Text) / CDbl(ed_VlTotal.Text) * 100
+            txt_PrDesconto.Text = If(CDbl(ed_VlTotal.Text) = 0, 0.0, CDbl(txt_VlDesconto.Text) / CDbl(ed_VlTotal.Text) * 100)
 
             lbl_PrDesconto_Cascata.Text = ""
 
@@ -549,7 +549,7 @@ Partial Public Class frm_Orcamentos_Itens
             End If
 
 
-            txt_PrDesconto.Text = CDbl(txt_VlDesconto.Text) / CDbl(ed_VlTotal.Text) * 100
+            txt_PrDesconto.Text = If(CDbl(ed_VlTotal.Text) = 0, 0.0, CDbl(txt_VlDesconto.Text) / CDbl(ed_VlTotal.Text) * 100)
 
             Formata_Campos()
             Provider_Erro(frm_Principal.ErrorProvider, txt_VlDesconto)

@@ -227,7 +227,7 @@ Partial Public Class frm_Orcamentos_Servicos
 
         ' The percentage is kept in step with the amount. For example, 15 off a total of 200 gives
         ' 15 / 200 * 100 = 7.5.
-        txt_PrDesconto.Text = CDbl(txt_VlDesconto.Text) / CDbl(ed_VlTotal.Text) * 100
+        txt_PrDesconto.Text = If(CDbl(ed_VlTotal.Text) = 0, 0.0, CDbl(txt_VlDesconto.Text) / CDbl(ed_VlTotal.Text) * 100)
         Call Formata_Campos()
     End Sub
 

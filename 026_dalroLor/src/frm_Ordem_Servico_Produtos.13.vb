@@ -31,7 +31,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
         End If
 
         'Ok Calcula o Percentual de Desconto
-        txt_PrDesconto.Text = CDbl(txt_VlDesconto.Text) / CDbl(ed_VlTotal.Text) * 100
+        txt_PrDesconto.Text = If(CDbl(ed_VlTotal.Text) = 0, 0.0, CDbl(txt_VlDesconto.Text) / CDbl(ed_VlTotal.Text) * 100)
 
         'Ok Normaliza o campos númericos
         Formata_Campos()

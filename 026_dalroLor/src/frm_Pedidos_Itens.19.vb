@@ -72,7 +72,7 @@ Partial Public Class frm_Pedidos_Itens
                 End If
 
                 ' Example: an amount of 25 on a total of 200 gives 25 / 200 * 100 = 12.5%.
-                txt_PrDesconto.Text = CDbl(txt_VlDesconto.Text) / CDbl(ed_VlTotal.Text) * 100
+                txt_PrDesconto.Text = If(CDbl(ed_VlTotal.Text) = 0, 0.0, CDbl(txt_VlDesconto.Text) / CDbl(ed_VlTotal.Text) * 100)
 
                 lbl_PrDesconto_Cascata.Text = ""
 
@@ -90,7 +90,7 @@ Partial Public Class frm_Pedidos_Itens
             ' This is recomputed outside the restriction branch, so the percentage matches the
             ' final amount even when X_Usa_Restricao is True or the range check changed the
             ' amount.
-            txt_PrDesconto.Text = CDbl(txt_VlDesconto.Text) / CDbl(ed_VlTotal.Text) * 100
+            txt_PrDesconto.Text = If(CDbl(ed_VlTotal.Text) = 0, 0.0, CDbl(txt_VlDesconto.Text) / CDbl(ed_VlTotal.Text) * 100)
 
             Formata_Campos()
             Provider_Erro(frm_Principal.ErrorProvider, txt_VlDesconto)

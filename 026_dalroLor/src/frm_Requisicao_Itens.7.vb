@@ -269,7 +269,7 @@ Partial Public Class frm_Requisicao_Itens
         ' The percentage is derived from the amount: 20.00 off a 200.00 total gives 10.
         ' DescontoDigitado = True records that the amount, not the percentage, was the value last
         ' entered.
-        txt_PrDesconto.Text = (CDbl(txt_VlDesconto.Text) / CDbl(ed_VlTotal.Text) * 100)
+        txt_PrDesconto.Text = If(CDbl(ed_VlTotal.Text) = 0, 0.0, CDbl(txt_VlDesconto.Text) / CDbl(ed_VlTotal.Text) * 100)
         DescontoDigitado = True
 
         Formata_Campos()
