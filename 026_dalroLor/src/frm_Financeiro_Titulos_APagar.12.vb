@@ -147,7 +147,7 @@ Partial Public Class frm_Financeiro_Titulos_APagar
 							  		", CD_ID_CONTA_ANALISE_CREDITO_DDA" & _
 							  		", DS_CHAVE_PIX" & _
 							  	") VALUES " & _
-								"(" & txt_Codigo.Text & ", " & Codigo_Usuario & ", " & Codigo_Usuario & ", " & Conta_Carteira & ", " & RsParcela.Fields("Cd_Item").Value & ", '" & Dt_Bco & "', " & Replace(CStr(Vl_Parcela + Vl_Acrescimo + Vl_Adicional_Parcelas), ",", ".") & ", " & Replace(CStr((Vl_Parcela + Vl_Acrescimo + Vl_Adicional_Parcelas) / CDbl(txt_VlCotacao.Text)), ",", ".") & String.Format(",{0} , '{1}')", IIf(Carteira.UtilizaContaCorrenteEntidade, ContaCorrente, "NULL"), IIf(ChavePixFornecedor <> "", Replace(ChavePixFornecedor, "'", "''"), "NULL")))
+								"(" & txt_Codigo.Text & ", " & Codigo_Usuario & ", " & Codigo_Usuario & ", " & Conta_Carteira & ", " & RsParcela.Fields("Cd_Item").Value & ", '" & Dt_Bco & "', " & Replace(CStr(Vl_Parcela + Vl_Acrescimo + Vl_Adicional_Parcelas), ",", ".") & ", " & Replace(CStr((Vl_Parcela + Vl_Acrescimo + Vl_Adicional_Parcelas) / CDbl(txt_VlCotacao.Text)), ",", ".") & String.Format(",{0} , {1})", IIf(Carteira.UtilizaContaCorrenteEntidade, ContaCorrente, "NULL"), IIf(ChavePixFornecedor <> "", "'" & Replace(ChavePixFornecedor, "'", "''") & "'", "NULL")))
 						Else
 							CnBanco.Execute(
 								"INSERT INTO TBL_FINANCEIRO_TITULOS_APAGAR_PARCELAS (" & _
@@ -161,7 +161,7 @@ Partial Public Class frm_Financeiro_Titulos_APagar
 							  		", CD_ID_CONTA_ANALISE_CREDITO_DDA" & _
 							  		", DS_CHAVE_PIX" & _
 							  	") VALUES " & _
-								"(" & txt_Codigo.Text & ", " & Codigo_Usuario & ", " & Codigo_Usuario & ", " & Conta_Carteira & ", " & RsParcela.Fields("Cd_Item").Value & ", '" & Dt_Bco & "', " & Replace(CStr(Vl_Parcela + Vl_Acrescimo + Vl_Adicional_Parcelas), ",", ".") & String.Format(",{0}, '{1}')", IIf((Carteira.UtilizaContaCorrenteEntidade) And (Not ContaCorrente Is Nothing), ContaCorrente, "NULL"), IIf(ChavePixFornecedor <> "", Replace(ChavePixFornecedor, "'", "''"), "NULL")))
+								"(" & txt_Codigo.Text & ", " & Codigo_Usuario & ", " & Codigo_Usuario & ", " & Conta_Carteira & ", " & RsParcela.Fields("Cd_Item").Value & ", '" & Dt_Bco & "', " & Replace(CStr(Vl_Parcela + Vl_Acrescimo + Vl_Adicional_Parcelas), ",", ".") & String.Format(",{0}, {1})", IIf((Carteira.UtilizaContaCorrenteEntidade) And (Not ContaCorrente Is Nothing), ContaCorrente, "NULL"), IIf(ChavePixFornecedor <> "", "'" & Replace(ChavePixFornecedor, "'", "''") & "'", "NULL")))
 						End If
 
 						RsParcela.MoveNext()
