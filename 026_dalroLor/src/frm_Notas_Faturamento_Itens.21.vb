@@ -15,6 +15,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
     ''' short. Otherwise it shows one combined warning and returns False.
     ''' </summary>
     Private Function Verifica_Estoque_Itens_NF() As Boolean
+        Dim Rst_Consulta As Recordset = Nothing
         Try
             Dim WCD_CME As Long = 0
             Dim WCD_MATERIAL As Long = 0
@@ -98,7 +99,6 @@ Partial Public Class frm_Notas_Faturamento_Itens
                 frm_Principal.st_Status.Text = "Aguarde... Verificando Estoque Disponível."
                 Application.DoEvents()
 
-                Dim Rst_Consulta As Recordset
                 Dim WSSQL As String
 
                 Rst_Consulta = New Recordset
@@ -280,6 +280,8 @@ Proximo_Material:
             ' function, so Visual Basic returns the Boolean default, False, and the caller treats
             ' the invoice as failing the stock check.
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, "", Nothing)
+        Finally
+            If Rst_Consulta IsNot Nothing AndAlso Rst_Consulta.State = 1 Then Rst_Consulta.Close()
         End Try
     End Function
 

@@ -91,10 +91,13 @@ Partial Public Class frm_Notas_Faturamento_NFSe
                 Procedures.Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, RdAdiantamentos, strSql)
 
                 strSql = String.Empty
-                ' Only the first grouped row is read, and each row covers one current account. The
+                ' Each row covers one current account, and the rows of all accounts are added. The
                 ' second query below is read the same way.
                 If .RecordCount > 0 Then
-                    strTotalBaixas = .Fields("VL_SAIDA").Value
+                    Do While .EOF = False
+                        strTotalBaixas = CDbl(strTotalBaixas) + CDbl(.Fields("VL_SAIDA").Value)
+                        .MoveNext()
+                    Loop
                 End If
                 If .State = 1 Then .Close()
 
@@ -108,7 +111,11 @@ Partial Public Class frm_Notas_Faturamento_NFSe
 
                 strSql = String.Empty
                 If .RecordCount > 0 Then
-                    strTotalEntradas = .Fields("VL_ENTRADA").Value
+                    Do While .EOF = False
+                        strTotalEntradas = CDbl(strTotalEntradas) + CDbl(.Fields("VL_ENTRADA").Value)
+                        .MoveNext()
+                    Loop
+                    .MoveFirst()
                 End If
             End With
 

@@ -228,6 +228,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
 
                 MsgBox("Nenhuma Série de Nota Fiscal esta Vinculada para a Filial Atual.", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, My.Application.Info.Title)
                 Me.Dispose()
+                Exit Sub
             End If
 
             Select Case frm_Nome

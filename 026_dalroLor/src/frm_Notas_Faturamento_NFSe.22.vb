@@ -41,6 +41,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
                         Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, Rst, Sql)
                         Sql = ""
 
+                        Try
                         If .RecordCount > 0 Then
 
                             Dim Vl_Base_ST As String = 0
@@ -144,9 +145,9 @@ Partial Public Class frm_Notas_Faturamento_NFSe
 
                         End If
 
-                        ' The recordset is closed only when no exception occurs; on error, control
-                        ' jumps to the handler and skips this line.
+                        Finally
                         .Close()
+                        End Try
 
                         Rst = Nothing
                     End With
@@ -177,7 +178,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
                         .ActiveConnection = CnBanco
                         .CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
-                        Sql = "SELECT (NR_QUANTIDADE * VL_UNITARIO_PAUTA_FILIAL) AS VL_BASE_ORIGEM, (NR_QUANTIDADE * VL_UNITARIO_PAUTA_ENTIDADE) AS VL_BASE_DESTINO FROM DBO.TBL_NOTAS_FATURAMENTO_ITENS WHERE CD_LANCAMENTO = " & lbl_Cod.Text
+                        Sql = "SELECT SUM(NR_QUANTIDADE * VL_UNITARIO_PAUTA_FILIAL) AS VL_BASE_ORIGEM, SUM(NR_QUANTIDADE * VL_UNITARIO_PAUTA_ENTIDADE) AS VL_BASE_DESTINO FROM DBO.TBL_NOTAS_FATURAMENTO_ITENS WHERE CD_LANCAMENTO = " & lbl_Cod.Text & " HAVING COUNT(*) > 0"
 
                         Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, Rst, Sql)
                         Sql = ""

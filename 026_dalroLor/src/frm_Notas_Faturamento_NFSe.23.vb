@@ -454,7 +454,9 @@ Partial Public Class frm_Notas_Faturamento_NFSe
             End Select
             Return blnRetorno
         Catch ex As Exception
-            ' No message is shown on an exception, and the status label keeps its last text.
+            ' The exception message is shown, the status bar is cleared and the caller sees False.
+            frm_Principal.st_Status.Text = ""
+            MsgBox(ex.Message, vbCritical + vbOKOnly, My.Application.Info.Title)
             blnRetorno = False
             Return blnRetorno
         End Try

@@ -341,6 +341,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                                                                "X_ATIVO = 1") <= 0 Then
                 MsgBox("Nenhuma Série de Nota Fiscal esta Vinculada para a Filial Atual.", vbExclamation, My.Application.Info.Title)
                 MyBase.Dispose()
+                Exit Sub
             End If
 
             Select Case Variaveis.frm_Nome

@@ -402,6 +402,8 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                     itensDescontoQuantidade.MoveNext()
                 End While
             End If
+            itensDescontoQuantidade.Close()
+            itensDescontoQuantidade = Nothing
             Return listaItens
 
         Catch ex As Exception
@@ -466,6 +468,8 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                         MsgBox("VALOR MENOR QUE MÍNIMO PERMITIDO!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_VlDesconto, _
                             "Desconto não permitido.", ErrorIconAlignment.MiddleLeft)
+                        itens.Close()
+                        itens = Nothing
 
                         ValidarDescontoItensPromocao = False
                         Exit Function

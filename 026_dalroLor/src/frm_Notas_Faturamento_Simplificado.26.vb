@@ -296,6 +296,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                         Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, rst_DadosItens, str_DadosItens)
                         str_DadosItens = String.Empty
 
+                        Try
                         If .RecordCount > 0 Then
 
                             Dim Icms_Base_St As String = 0
@@ -368,7 +369,9 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
 
                         End If
 
+                        Finally
                         .Close()
+                        End Try
                     End With
 
                     rst_DadosItens = Nothing
@@ -398,10 +401,10 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                         .ActiveConnection = ConexaoBd.CnBanco
                         .CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
-                        str_Pesquisa = "SELECT (NR_QUANTIDADE * VL_UNITARIO_PAUTA_FILIAL) AS VL_BASE_ORIGEM, " & _
-                                       "(NR_QUANTIDADE * VL_UNITARIO_PAUTA_ENTIDADE) AS VL_BASE_DESTINO " & _
+                        str_Pesquisa = "SELECT SUM(NR_QUANTIDADE * VL_UNITARIO_PAUTA_FILIAL) AS VL_BASE_ORIGEM, " & _
+                                       "SUM(NR_QUANTIDADE * VL_UNITARIO_PAUTA_ENTIDADE) AS VL_BASE_DESTINO " & _
                                        "FROM DBO.TBL_NOTAS_FATURAMENTO_ITENS " & _
-                                       "WHERE CD_LANCAMENTO = " & lbl_Cod.Text
+                                       "WHERE CD_LANCAMENTO = " & lbl_Cod.Text & " HAVING COUNT(*) > 0"
                         Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, rst_Pesquisa, str_Pesquisa)
                         str_Pesquisa = String.Empty
 

@@ -19,6 +19,8 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
 
         Dim X_Msg_Erro As String = ""
         Dim RegistroSepr As Boolean = False
+        Dim RsItens As ADODB.Recordset = Nothing
+        Dim RsEstoque As ADODB.Recordset = Nothing
 
         Try
 
@@ -30,7 +32,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
             X_Msg_Erro = ""
             RegistroSepr = False
 
-            Dim RsItens As New ADODB.Recordset
+            RsItens = New ADODB.Recordset
             Dim SQL As String = ""
             With RsItens
                 .ActiveConnection = ConexaoBd.CnBanco
@@ -136,7 +138,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                         '
                         ' verifica lotes e gera log do estoque insuficiente
                         '
-                        Dim RsEstoque As New ADODB.Recordset
+                        RsEstoque = New ADODB.Recordset
                         With RsEstoque
                             .ActiveConnection = ConexaoBd.CnBanco
                             .CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -480,6 +482,9 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
             ' inserted into TMP_VALIDACAO_ESTOQUE stay, because each insert runs on its own with
             ' no enclosing transaction.
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, "", Nothing)
+        Finally
+            If RsEstoque IsNot Nothing AndAlso RsEstoque.State = 1 Then RsEstoque.Close()
+            If RsItens IsNot Nothing AndAlso RsItens.State = 1 Then RsItens.Close()
         End Try
 
     End Function

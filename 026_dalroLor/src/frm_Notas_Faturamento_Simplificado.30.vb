@@ -425,7 +425,9 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
             End Select
 
         Catch ex As Exception
-            ' Any exception ends the function with False and no message.
+            ' The exception message is shown, the status bar is cleared and the caller sees False.
+            frm_Principal.st_Status.Text = ""
+            MsgBox(ex.Message, vbCritical + vbOKOnly, My.Application.Info.Title)
             Consulta_Situacao_Lote_NFSE_WS = False
         End Try
 
