@@ -10,6 +10,7 @@ Partial Public Class frm_Notas_Faturamento
 
         Dim armazenarNaPropriaFilial = ArmazenamentoNaPropriaFilial()
         Dim codigoEnderecoArmazenagem = ObterCodigoEnderecoArmazenagem(armazenarNaPropriaFilial)
+        If codigoEnderecoArmazenagem = 0 Then Exit Sub
 
         Armazenamento.GravarArmazenamentoNf(Lancamento, codigoEnderecoArmazenagem, armazenarNaPropriaFilial)
 
@@ -21,8 +22,9 @@ Partial Public Class frm_Notas_Faturamento
 
     ''' <summary>
     ''' In the own-branch case the code comes from ed_Filial. Otherwise the address search sets
-    ''' Codigo_Pesquisado. CInt throws if either is empty or non-numeric, and the exception then
-    ''' leaves ArmazenagemSiproquim before anything is written.
+    ''' Codigo_Pesquisado, which stays 0 when the search closes without a choice; then
+    ''' ArmazenagemSiproquim writes nothing. CInt throws if ed_Filial is empty or non-numeric, and
+    ''' the exception then leaves ArmazenagemSiproquim before anything is written.
     ''' </summary>
     Private Function ObterCodigoEnderecoArmazenagem(ByVal armazenarNaPropriaFilial As Boolean) As Integer
 
@@ -30,6 +32,7 @@ Partial Public Class frm_Notas_Faturamento
             Return CInt(ed_Filial.Text)
         Else
             frm_Chamou = Name
+            Codigo_Pesquisado = 0
             Centra_Pesquisa(frm_PesqEntidades_Endereco_Entrega, "frm_Entidades_Endereco_Entrega")
             Return CInt(Codigo_Pesquisado)
         End If

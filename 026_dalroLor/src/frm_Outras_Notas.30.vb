@@ -106,9 +106,11 @@ Partial Public Class frm_Outras_Notas
             codigoEnderecoArmazenagem = CInt(ed_Filial.Text)
         Else
             frm_Chamou = Name
+            Codigo_Pesquisado = 0
             Centra_Pesquisa(frm_PesqEntidades_Endereco_Entrega, "frm_Entidades_Endereco_Entrega")
             codigoEnderecoArmazenagem = CInt(Codigo_Pesquisado)
         End If
+        If codigoEnderecoArmazenagem = 0 Then Exit Sub
         Armazenamento.GravarArmazenamentoNf(Lancamento, codigoEnderecoArmazenagem, armazenarNaPropriaFilial)
     End Sub
 
