@@ -310,6 +310,7 @@ Partial Public Class frm_NFSe_WebServices
                     ' here. An empty or non-numeric code only shows the error icon and lets focus
                     ' move on.
                     If Tb_Temp.RecordCount = 0 Then
+                        lbl_Filial.Text = ""
                         Call Provider_Erro(frm_Principal.ErrorProvider, ed_Filial, "Nenhuma Filial com este Código", ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
                     Else
