@@ -294,7 +294,7 @@ Public Class frm_Requisicao_Itens_Numero_Serie
                 Application.DoEvents()
 
                 If Funcoes.Busca_Count("TBL_REQUISICAO_ITENS_NUMEROS_SERIE AS SERIE INNER JOIN TBL_REQUISICAO AS CABECALHO ON SERIE.CD_REQUISICAO = CABECALHO.CD_REQUISICAO", String.Format("SERIE.DS_NR_SERIE = '{0}' AND CABECALHO.CD_STATUS = 2", Me.txt_Serie.Text.Replace("'", "''"))) > 0 OrElse
-                        Funcoes.Busca_Count("TBL_REQUISICAO_ITENS_NUMEROS_SERIE AS SERIE INNER JOIN TBL_REQUISICAO AS CABECALHO ON SERIE.CD_REQUISICAO = CABECALHO.CD_REQUISICAO", String.Format("SERIE.DS_NR_SERIE = '{0}' AND CABECALHO.CD_REQUISICAO = {1}", Me.txt_Serie.Text.Replace("'", "''"), frm_Requisicao_Itens.ed_Requisicao.Text)) > 0 OrElse
+                        Funcoes.Busca_Count("TBL_REQUISICAO_ITENS_NUMEROS_SERIE AS SERIE INNER JOIN TBL_REQUISICAO AS CABECALHO ON SERIE.CD_REQUISICAO = CABECALHO.CD_REQUISICAO", String.Format("SERIE.DS_NR_SERIE = '{0}' AND CABECALHO.CD_REQUISICAO = {1}", Me.txt_Serie.Text.Replace("'", "''"), frm_Requisicao_Itens.ed_Requisicao.Text) & If(IsNumeric(Me.lbl_Item.Text), " AND NOT (SERIE.CD_ITEM_ORDEM = " & CLng(frm_Requisicao_Itens.ed_Item.Text) & " AND SERIE.CD_ITEM = " & CLng(Me.lbl_Item.Text) & ")", "")) > 0 OrElse
                         Funcoes.Busca_Count("TBL_MATERIAIS_KARDEX_ARMAMENTO_SERIE", String.Format("NR_SERIE = '{0}'", Me.txt_Serie.Text.Replace("'", "''"))) > 0 Then
                     MsgBox("JÁ EXISTE UMA SÉRIE INFORMADA COM O VALOR ATUAL!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                     Me.txt_Serie.Text = ""
