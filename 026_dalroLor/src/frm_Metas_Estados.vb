@@ -222,6 +222,9 @@ Public Class frm_Metas_Estados
         Try
             Call Type_Cast(Me)
 
+            Bs_Pesquisa.CancelEdit()
+            Ds_Pesquisa.RejectChanges()
+
             ' Cancelling returns to the new-entry state, not to a browse state.
             Call Controla_Botoes(1)
         Catch em As Exception
