@@ -592,6 +592,7 @@ Public Class frm_Modelo_Baixa_Titulos_Itens
                 If Not btn_Editar.Enabled Then
                     If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then
                         Gravar(0)
+                        If btn_Salvar.Enabled Then Exit Sub
                     End If
                 End If
             End If
