@@ -44,6 +44,8 @@ Partial Public Class frm_NotaFiscal_Entrada
 #Region "Métodos"
 
 	Private Sub Gera_Contas_APagar_Retidos()
+		Dim oRsNotasFiscaisItens As New ADODB.Recordset
+		Dim rsCadastroTitulos As New ADODB.Recordset
 		Try
 
 			If Not Me.X_Gerar_CP_Imposto_Retido Then
@@ -57,7 +59,6 @@ Partial Public Class frm_NotaFiscal_Entrada
 			Dim X_DT_Emissao As String = ""
 			Dim X_DT_Pagamento As String = ""
 
-			Dim oRsNotasFiscaisItens As New ADODB.Recordset
 			With oRsNotasFiscaisItens
 				.ActiveConnection = ConexaoBd.CnBanco
 				.CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -70,7 +71,6 @@ Partial Public Class frm_NotaFiscal_Entrada
 
 			If oRsNotasFiscaisItens.RecordCount > 0 Then
 
-				Dim rsCadastroTitulos As New ADODB.Recordset
 				With rsCadastroTitulos
 					.ActiveConnection = ConexaoBd.CnBanco
 					.CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -207,6 +207,7 @@ Partial Public Class frm_NotaFiscal_Entrada
 							End If
 
 							X_Valor = 0
+							X_DT_Pagamento = ""
 
 							rsCadastroTitulos.MoveNext()
 
@@ -220,6 +221,7 @@ Partial Public Class frm_NotaFiscal_Entrada
 
 			End If
 
+			If oRsNotasFiscaisItens.State = ADODB.ObjectStateEnum.adStateOpen Then oRsNotasFiscaisItens.Close()
 			oRsNotasFiscaisItens = Nothing
 			lngCD_Titulo = Nothing
 
@@ -229,14 +231,17 @@ Partial Public Class frm_NotaFiscal_Entrada
 
 		Catch ex As System.Exception
 			Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+		Finally
+			If oRsNotasFiscaisItens IsNot Nothing AndAlso oRsNotasFiscaisItens.State = ADODB.ObjectStateEnum.adStateOpen Then oRsNotasFiscaisItens.Close()
+			If rsCadastroTitulos.State = ADODB.ObjectStateEnum.adStateOpen Then rsCadastroTitulos.Close()
 		End Try
 	End Sub
 
 	Private Sub Atualiza_ChaveNFe_Entrada(codigoEntrada As String)
 
+		Dim rsChaveNota As New ADODB.Recordset
+		Dim rsChaveEntrada As New ADODB.Recordset
 		Try
-			Dim rsChaveNota As New ADODB.Recordset
-			Dim rsChaveEntrada As New ADODB.Recordset
 
 			Dim Sql As String = String.Empty
 
@@ -291,6 +296,9 @@ Partial Public Class frm_NotaFiscal_Entrada
 
 		Catch ex As System.Exception
 			Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+		Finally
+			If rsChaveNota.State = ADODB.ObjectStateEnum.adStateOpen Then rsChaveNota.Close()
+			If rsChaveEntrada.State = ADODB.ObjectStateEnum.adStateOpen Then rsChaveEntrada.Close()
 		End Try
 	End Sub
 
