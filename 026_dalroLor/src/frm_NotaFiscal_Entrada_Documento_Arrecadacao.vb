@@ -502,6 +502,7 @@ Public Class frm_NotaFiscal_Entrada_Documento_Arrecadacao
 
                 Else
                     Controla_Botoes(4)
+                    Call Loading_Fim(False)
                     Exit Sub
                 End If
             End With
@@ -525,8 +526,11 @@ Public Class frm_NotaFiscal_Entrada_Documento_Arrecadacao
     Private Sub Novo(ByVal Comando As Byte)
         Try
             ' A parent entry with status 2 or 99 takes no new items here. For those statuses,
-            ' Shown loads item 1 for viewing instead.
-            If frm_NotaFiscal_Entrada.ed_Status.Text = 2 Or frm_NotaFiscal_Entrada.ed_Status.Text = 99 Then Exit Sub
+            ' Shown loads item 1 for viewing instead, and so does a delete (Comando 2).
+            If frm_NotaFiscal_Entrada.ed_Status.Text = 2 Or frm_NotaFiscal_Entrada.ed_Status.Text = 99 Then
+                If Comando = 2 Then Codigo_Pesquisado = 1 : Call Localizar()
+                Exit Sub
+            End If
 
             st_Status.Text = "Aguarde... Adicionando Novo Registro."
             Application.DoEvents()
@@ -798,11 +802,12 @@ Public Class frm_NotaFiscal_Entrada_Documento_Arrecadacao
     End Sub
     Private Sub frm_NotaFiscal_Entrada_Documento_Arrecadacao_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         Try
-            ' When the form is opened from a search with a chosen item, that item is loaded and
-            ' the rest of the setup below is skipped.
+            ' When the form is opened from a search with a chosen item, the grid header is set
+            ' up, that item is loaded and the rest of the setup below is skipped.
             Select Case frm_Nome
                 Case "CHAMOU_CADASTRO"
                     If Codigo_Pesquisado > 0 Then
+                        Call Alinha_Header()
                         Localizar()
                         Exit Sub
                     End If
