@@ -8,7 +8,6 @@ Partial Public Class frm_NotaFiscal_Entrada
     ''' Catch rolls back the rows already written and reports the message.
     ''' </summary>
     Private Sub Documento_Baixa_Adiantamento()
-        Dim Em_Transacao As Boolean = False
         Try
             '###################################################################################################
             '(ROTINA PROVISÓRIA ATÉ DEIXAR O MODELO DE DADOS DO ENTRADAS => TITULOS APAGAR
@@ -190,8 +189,7 @@ Partial Public Class frm_NotaFiscal_Entrada
                                     ' instalment stays open on the advance. The query has no ORDER
                                     ' BY, so instalments are taken in the order the server returns
                                     ' them.
-                                    ConexaoBd.CnBanco.BeginTrans()
-                                    Em_Transacao = True
+                                    If Transacao_Iniciar(Me) = False Then Exit Sub
                                     While Not Rst_Parcelas.EOF AndAlso Vl_Pagamento_Atual > 0
 
                                         My.Forms.frm_Principal.st_Status.Text = "Aguarde ... Gerando Baixa Título/Adiantamento."
@@ -362,8 +360,7 @@ Partial Public Class frm_NotaFiscal_Entrada
 
                                         Rst_Parcelas.MoveNext()
                                     End While
-                                    ConexaoBd.CnBanco.CommitTrans()
-                                    Em_Transacao = False
+                                    If Transacao_Finalizar(Me) = False Then Exit Sub
                                 Else
                                     MsgBox("Saldo de Adiantamento não pode ser Utilizado!" & _
                                            vbNewLine & "Entidade não Possui Nenhuma Conta Contábil Vinculada.", _
@@ -391,9 +388,7 @@ Partial Public Class frm_NotaFiscal_Entrada
             '###################################################################################################
 
         Catch ex As Exception
-            If Em_Transacao Then
-                ConexaoBd.CnBanco.RollbackTrans()
-            End If
+            Call Transacao_Cancelar(Me)
             Call Trata_Erros(ex.Message & vbNewLine & _
                                 "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, _
                                 Me.Name, Nothing)

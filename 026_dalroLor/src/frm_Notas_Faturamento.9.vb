@@ -29,7 +29,6 @@ Partial Public Class frm_Notas_Faturamento
 
         Dim ObjetoQuery As ADODB.Recordset = Nothing
         Dim OBJETOQUERY1 As ADODB.Recordset = Nothing
-        Dim Em_Transacao As Boolean = False
 
         Try
 
@@ -208,8 +207,7 @@ Partial Public Class frm_Notas_Faturamento
                                 ' instalments of 600 settles 600, then 400, and the next pass
                                 ' stops because the remainder is 0. A balance equal to the
                                 ' instalment takes the Else branch, which applies the same amount.
-                                ConexaoBd.CnBanco.BeginTrans()
-                                Em_Transacao = True
+                                If Transacao_Iniciar(Me) = False Then Exit Sub
                                 Do While .EOF = False
 
                                     If Vl_Baixa_Adto > 0 Then
@@ -304,8 +302,7 @@ Partial Public Class frm_Notas_Faturamento
                                     End If
                                     OBJETOQUERY1.MoveNext()
                                 Loop
-                                ConexaoBd.CnBanco.CommitTrans()
-                                Em_Transacao = False
+                                If Transacao_Finalizar(Me) = False Then Exit Sub
                             End With
 
                             ' Closes the instalments recordset only after the loop, because the
@@ -323,7 +320,7 @@ Partial Public Class frm_Notas_Faturamento
             ObjetoQuery = Nothing
 
         Catch ex As Exception
-            If Em_Transacao Then Transacao_Cancelar(Me)
+            Call Transacao_Cancelar(Me)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         Finally
             If OBJETOQUERY1 IsNot Nothing AndAlso OBJETOQUERY1.State = 1 Then OBJETOQUERY1.Close()
