@@ -120,45 +120,19 @@ Partial Public Class frm_NotaFiscal_Entrada
             End If
             Tb2.Close()
 
-            ' For each payable of this entry with no settlement rows, the receipts, installments
-            ' and agenda items keyed by its CD_LANCAMENTO are removed before the title row. Any
-            ' settlement stops the cancellation before the status change at 178.
+            ' None of the payables has a settlement now, so for each of them the receipts,
+            ' installments and agenda items keyed by its CD_LANCAMENTO are removed before the
+            ' title row.
             If Tb1.RecordCount > 0 Then
 
                 While Tb1.EOF = False
 
-                    Tb2 = New ADODB.Recordset
-                    With Tb2
-                        .ActiveConnection = ConexaoBd.CnBanco
-                        .CursorLocation = 3
-                    End With
+                    Call Procedures.Deleta_RegTabela("TBL_FINANCEIRO_RECIBO", "CD_LANCAMENTO_CP", Tb1.Fields("CD_LANCAMENTO").Value)
+                    Call Procedures.Deleta_RegTabela("TBL_FINANCEIRO_TITULOS_APAGAR_PARCELAS", "CD_LANCAMENTO", Tb1.Fields("CD_LANCAMENTO").Value)
+                    Call Procedures.Deleta_RegTabela("TBL_AGENDA_COMPROMISSOS", "CD_LANCAMENTO_CP", Tb1.Fields("CD_LANCAMENTO").Value)
 
-                    X_SQL = "SELECT CD_LANCAMENTO " &
-                            "FROM DBO.TBL_FINANCEIRO_TITULOS_APAGAR_BAIXAS " &
-                            "WHERE (CD_LANCAMENTO = " & Tb1.Fields("CD_LANCAMENTO").Value & ")"
+                    ConexaoBd.CnBanco.Execute("DELETE FROM DBO.TBL_FINANCEIRO_TITULOS_APAGAR WHERE (CD_LANCAMENTO = " & Tb1.Fields("CD_LANCAMENTO").Value & ")")
 
-                    Call Procedures.Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Tb2, X_SQL)
-                    X_SQL = String.Empty
-
-                    If Tb2.RecordCount = 0 Then     ' -- Nenhum Titulo Baixado
-
-                        Call Procedures.Deleta_RegTabela("TBL_FINANCEIRO_RECIBO", "CD_LANCAMENTO_CP", Tb1.Fields("CD_LANCAMENTO").Value)
-                        Call Procedures.Deleta_RegTabela("TBL_FINANCEIRO_TITULOS_APAGAR_PARCELAS", "CD_LANCAMENTO", Tb1.Fields("CD_LANCAMENTO").Value)
-                        Call Procedures.Deleta_RegTabela("TBL_AGENDA_COMPROMISSOS", "CD_LANCAMENTO_CP", Tb1.Fields("CD_LANCAMENTO").Value)
-
-                        ConexaoBd.CnBanco.Execute("DELETE FROM DBO.TBL_FINANCEIRO_TITULOS_APAGAR WHERE (CD_LANCAMENTO = " & Tb1.Fields("CD_LANCAMENTO").Value & ")")
-
-                    End If
-
-                    If Tb2.RecordCount > 0 Then
-                        MsgBox("Atenção! Titulo já baixado pelo Financeiro Contas a Pagar! Para Cancelar Cancele a Baixa do Titulo.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
-                        frm_Principal.st_Status.Text = "Titulo Já Baixado pelo Financeiro."
-                        Application.DoEvents()
-
-                        Exit Sub
-                    End If
-
-                    Tb2.Close() : Tb2 = Nothing
                     Tb1.MoveNext()
 
                 End While
