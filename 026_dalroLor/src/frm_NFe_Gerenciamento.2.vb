@@ -298,25 +298,9 @@ Partial Public Class frm_NFe_Gerenciamento
 
             Next
 
-            ' The deletes run here when every copy succeeded; on an exception the Catch clears
-            ' the working folders instead, so the next row starts with empty working folders.
-            Dim itensArquivosDistribuicaoXml As String() =
-                Directory.GetFiles(diretorioArquivoNfeDistribuicao, "*")
-
-            For Each item In itensArquivosDistribuicaoXml
-
-                Call File.Delete(item)
-
-            Next
-
-            Dim itensArquivosDanfe As String() =
-                Directory.GetFiles(diretorioArquivosDanfe, "*")
-
-            For Each item In itensArquivosDanfe
-
-                Call File.Delete(item)
-
-            Next
+            ' The working folders are cleared here when every copy succeeded, and by the Catch on
+            ' an exception, so the next row starts with empty working folders.
+            Call LimparArquivosTrabalho()
 
         Catch ex As Exception
 
