@@ -575,8 +575,6 @@ Partial Public Class frm_NotaFiscal_Entrada
 
                                 Using requestStream As Stream = request.GetRequestStream()
                                     requestStream.Write(sourceStream, 0, sourceStream.Length)
-                                    requestStream.Close()
-                                    requestStream.Dispose()
                                 End Using
 
                             Catch ex As WebException

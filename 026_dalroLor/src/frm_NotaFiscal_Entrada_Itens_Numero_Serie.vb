@@ -342,7 +342,7 @@ Public Class frm_NotaFiscal_Entrada_Itens_Numero_Serie
                 .Fields("NR_QUANTIDADE_COMPRA").Value = CDbl(frm_NotaFiscal_Entrada_Itens.txt_NrQuantidade.Text)
                 ' The stored value is trimmed and has CR and tab characters removed, the same
                 ' value the duplicate checks above compare.
-                .Fields("DS_NR_SERIE").Value = RemoverCaracteresEspeciais(Me.txt_Serie.Text.Trim, New Char() {ControlChars.Cr, ControlChars.Tab})
+                .Fields("DS_NR_SERIE").Value = Serie_Verificada
                 If Trim(txt_CNPJ_Importador.Text) <> "" Then
                     .Fields("NR_CNPJ_IMPORTADOR").Value = Me.txt_CNPJ_Importador.Text
                 Else
