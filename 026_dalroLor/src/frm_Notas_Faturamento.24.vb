@@ -713,10 +713,8 @@ Partial Public Class frm_Notas_Faturamento
 
         Catch ex As Exception
 
-            ' The exception message is shown, the status bar is cleared and the caller sees False.
-            frm_Principal.st_Status.Text = ""
-
-            MsgBox(ex.Message, vbCritical + vbOKOnly, My.Application.Info.Title)
+            ' The error is reported through Trata_Erros and the caller sees False.
+            Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 
             Consulta_Situacao_Lote_NFSE_WS = False
 
