@@ -471,6 +471,7 @@ Public Class frm_Notas_Faturamento_Complementar
             End With
 
             Call Controla_Botoes(4)
+            Call Loading_Fim(False)
 
             frm_Principal.st_Status.Text = "Pronto."
 
@@ -689,7 +690,7 @@ Public Class frm_Notas_Faturamento_Complementar
                 .ActiveConnection = CnBanco
                 .CursorLocation = 3
 
-                Sql = "SELECT * FROM DBO.TBL_NOTAS_FATURAMENTO_COMPLEMENTARES WHERE (CD_LANCAMENTO = " & ed_Entrada.Text & ")"
+                Sql = "SELECT * FROM DBO.TBL_NOTAS_FATURAMENTO_COMPLEMENTARES WHERE (CD_LANCAMENTO = " & ed_Entrada.Text & ") ORDER BY CD_ITEM"
                 Call Abrir_RecordSet(MethodBase.GetCurrentMethod.Name, Me.Name, 0, Rst_Contas, Sql)
                 Sql = ""
 
