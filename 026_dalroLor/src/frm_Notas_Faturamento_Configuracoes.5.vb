@@ -75,9 +75,9 @@ Partial Public Class frm_Notas_Faturamento_Configuracoes
                 If Not IsDBNull(.Fields("DS_FRETE").Value) Then lblFrete.Text = .Fields("DS_FRETE").Value
                 If Not IsDBNull(.Fields("DS_CONSUMER_SECRET_TALROLIX").Value) Then txtConsumerSecret.Text = .Fields("DS_CONSUMER_SECRET_TALROLIX").Value
                 ' cmb_Validar_Estoque is assigned again further down from X_VALIDA_ESTOQUE, and
-                ' that later value is the one that stays. X_AMBIENTE_TALROLIX is also read into
+                ' that later value is the one that stays. X_AMBIENTE_TALROLIX is read into
                 ' cbxAmbienteTrabalhoTalroLix near the end.
-                cmb_Validar_Estoque.SelectedIndex = Convert.ToInt32(.Fields("X_AMBIENTE_TALROLIX").Value)
+                cmb_Validar_Estoque.SelectedIndex = Convert.ToInt32(.Fields("X_VALIDA_ESTOQUE").Value)
 
                 ' Convert.ToInt32 on a DBNull value throws InvalidCastException. An index outside
                 ' the combo's item list throws ArgumentOutOfRangeException. Either one jumps to
