@@ -27,10 +27,11 @@ Partial Public Class frm_Notas_Faturamento_Configuracoes
                 Exit Sub
             End If
 
-            ' Only text that IsNumeric accepts is looked up, and it goes into the query unquoted,
-            ' as a number. Any other text, including an empty box, clears the label and the error
-            ' and lets focus leave.
-            If IsNumeric(txt_Serie_Padrao_NF.Text) Then
+            ' Only text that parses as a whole number is looked up, and the parsed value goes into
+            ' the query as a number. Any other text, including an empty box, clears the label and
+            ' the error and lets focus leave.
+            Dim codigoSerie As Long
+            If Long.TryParse(txt_Serie_Padrao_NF.Text, codigoSerie) Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Série Padrão NF."
                 ' DoEvents lets the status text repaint before the query blocks the UI thread. Any
                 ' other queued messages are also handled at this point.
@@ -48,7 +49,7 @@ Partial Public Class frm_Notas_Faturamento_Configuracoes
                     ' branch, is reported as not found.
                     Sql = "SELECT DS_SERIE " & _
                           "FROM DBO.TBL_EMPRESAS_FILIAIS_SERIE_NOTAS " & _
-                          "WHERE CD_SERIE = " & txt_Serie_Padrao_NF.Text & " " & _
+                          "WHERE CD_SERIE = " & codigoSerie & " " & _
                           "AND CD_FILIAL = " & Variaveis.Codigo_Filial & " " & _
                           "AND CD_EMPRESA = " & Variaveis.Codigo_Empresa & " " & _
                           "AND X_ATIVO = 1"
@@ -450,12 +451,13 @@ Partial Public Class frm_Notas_Faturamento_Configuracoes
     End Sub
 
     ''' <summary>
-    ''' Looks up the currency description for a numeric code. Non-numeric text, including an empty
+    ''' Looks up the currency description for a whole-number code. Any other text, including an empty
     ''' box, returns String.Empty without touching the database.
     ''' </summary>
     Private Function BuscarDescricaoMoeda(codigoConta As String) As String
-        If IsNumeric(codigoConta) Then
-            Return ObterInstancia.BuscarPorQuery(Of String)($"SELECT DS_MOEDA FROM TBL_FINANCEIRO_MOEDAS WHERE CD_MOEDA = {codigoConta}")
+        Dim codigoMoeda As Long
+        If Long.TryParse(codigoConta, codigoMoeda) Then
+            Return ObterInstancia.BuscarPorQuery(Of String)($"SELECT DS_MOEDA FROM TBL_FINANCEIRO_MOEDAS WHERE CD_MOEDA = {codigoMoeda}")
         Else
             Return String.Empty
         End If
