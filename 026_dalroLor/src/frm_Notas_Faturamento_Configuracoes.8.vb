@@ -43,7 +43,9 @@ Partial Public Class frm_Notas_Faturamento_Configuracoes
     End Sub
 
     Private Sub txtFrete_KeyDown(sender As Object, e As KeyEventArgs) Handles txtFrete.KeyDown
-        Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
+        If e.KeyCode = Keys.Enter Then
+            Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
+        End If
     End Sub
 
     Private Sub btnClassificacaoClienteNacional_Click(sender As Object, e As EventArgs) Handles btnClassificacaoClienteNacional.Click
