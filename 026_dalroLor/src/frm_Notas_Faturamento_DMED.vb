@@ -415,6 +415,7 @@ Public Class frm_Notas_Faturamento_DMED
 
             Formata_Campos()
             Controla_Botoes(4)
+            Loading_Fim(False)
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As System.Exception
             Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
@@ -562,7 +563,7 @@ Public Class frm_Notas_Faturamento_DMED
                 .ActiveConnection = CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
             End With
-            Sql = "SELECT * FROM DBO.TBL_NOTAS_FATURAMENTO_DMED WHERE (CD_LANCAMENTO = " & Val(ed_Entrada.Text) & ")"
+            Sql = "SELECT * FROM DBO.TBL_NOTAS_FATURAMENTO_DMED WHERE (CD_LANCAMENTO = " & Val(ed_Entrada.Text) & ") ORDER BY CD_ITEM"
             Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, RcParcelas, Sql)
             Sql = String.Empty
             If RcParcelas.RecordCount > 0 Then
