@@ -796,7 +796,7 @@ Public Class frm_Notas_Faturamento_Dados_Agropecuarios
                 Exit Sub
             End If
 
-            If dvgDefensivos.Rows.Count >= 20 Then
+            If _idDefensivoEdicao = 0 AndAlso dvgDefensivos.Rows.Count >= 20 Then
                 MsgBox("Limite Máximo de 20 Defensivos Agrícolas por NF-e Atingido.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                 Exit Sub
             End If
