@@ -130,6 +130,8 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
                             '--------------------------------------------------------------------------------------------------------------------------------------------------------------------------------------
                             '4. DANFE_MENSAGENS_PADRAO
 
+                            Executar_Consulta("DELETE FROM DBO.TMP_NFE_DANFE_MENSAGENS_PADRAO WHERE (CD_LANCAMENTO = ?)", CLng(Cod_Lancamento_NF))
+
                             ConexaoBd.CnBanco.Execute("INSERT INTO DBO.TMP_NFE_DANFE_MENSAGENS_PADRAO(CD_LANCAMENTO, DS_MENSAGEM) " &
                             "SELECT 				                        CD_LANCAMENTO, DS_MENSAGEM FROM DBO.TBL_NOTAS_FATURAMENTO_MENSAGENS " &
                             "WHERE (CD_LANCAMENTO =" & Cod_Lancamento_NF & ")")
@@ -297,6 +299,7 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
         Catch ex As Exception
             ' The error text carries the method name. Any rows already inserted into the temporary
             ' tables stay until this user's next run clears them.
+            Me.Cursor = Cursors.Default
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
 
