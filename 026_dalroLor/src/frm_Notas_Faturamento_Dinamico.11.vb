@@ -233,7 +233,7 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
                 ' Same filter as in Relatorio_NF_Boletos: a species from ObterEspeciesNf, a
                 ' numeric document number and a ticked row.
                 If Not IsDBNull(DS_ESPECIE_NF) AndAlso DS_ESPECIE_NF IsNot Nothing AndAlso ObterEspeciesNf.Contains(DS_ESPECIE_NF.ToString.Trim) AndAlso
-                    IsNumeric(dgv_Nota.Rows(intCont).Cells("NR_DOCUMENTO").Value) AndAlso dgv_Nota.Rows(intCont).Cells("X_TRANSMITIR").Value = True Then
+                    IsNumeric(dgv_Nota.Rows(intCont).Cells("NR_DOCUMENTO").Value) AndAlso Not IsDBNull(dgv_Nota.Rows(intCont).Cells("X_TRANSMITIR").Value) AndAlso CBool(dgv_Nota.Rows(intCont).Cells("X_TRANSMITIR").Value) Then
 
                     If Trim(Variaveis.Ds_Formula_Relatorio) = "" Then
 
@@ -340,6 +340,8 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
 
                         If X_Grava Then
 
+                            .Close()
+                            frm_Principal.st_Status.Text = "Pronto."
                             Cursor.Current = System.Windows.Forms.Cursors.Default
 
                             Exit Sub
@@ -354,6 +356,8 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
                                    "Não é Possível Gravar/Disponibilizar o XML NF-e OnLine." & vbNewLine & _
                                    "Verifique o Cadastro da Filial.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
 
+                            .Close()
+                            frm_Principal.st_Status.Text = "Pronto."
                             Cursor.Current = System.Windows.Forms.Cursors.Default
 
                             Exit Sub
@@ -366,6 +370,8 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
                                    "Não é Possível Gravar/Disponibilizar o XML NF-e OnLine." & vbNewLine & _
                                    "Verifique o Cadastro da Filial.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
 
+                            .Close()
+                            frm_Principal.st_Status.Text = "Pronto."
                             Cursor.Current = System.Windows.Forms.Cursors.Default
 
                             Exit Sub
@@ -378,6 +384,8 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
                                    "Não é Possível Gravar/Disponibilizar o XML NF-e OnLine." & vbNewLine & _
                                    "Verifique o Cadastro da Filial.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
 
+                            .Close()
+                            frm_Principal.st_Status.Text = "Pronto."
                             Cursor.Current = System.Windows.Forms.Cursors.Default
 
                             Exit Sub
@@ -462,7 +470,7 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
 
                         Dim getContentBytes As Byte() = System.IO.File.ReadAllBytes(Ds_Arquivo_Origem)
 
-                        Dim ioStream As IO.Stream
+                        Dim ioStream As IO.Stream = Nothing
                         Try
                             ioStream = ftpRequest2.GetRequestStream()
                             ioStream.Write(getContentBytes, 0, getContentBytes.Length)
@@ -490,6 +498,8 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
                             ' Leaves before X_GRAVOU_XML_FTP is set, so a failed upload is not
                             ' recorded and the next call without a forced resend tries again.
                             Exit Sub
+                        Finally
+                            If ioStream IsNot Nothing Then ioStream.Dispose()
                         End Try
 
                         frm_Principal.st_Status.Text = "Aguarde... Atualizando Status de Envio XML/NF-e OnLine."
