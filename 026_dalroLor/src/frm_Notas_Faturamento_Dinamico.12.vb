@@ -74,15 +74,15 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
                 ElseIf X_Exibir_NF_Faturadas.Checked Then
                     Filtro = Filtro & " AND (CD_STATUS = 2 OR CD_STATUS_NFSE = 4)"
                 ElseIf X_Exibir_Notas_Fiscais_Servico_Sem_Status.Checked Then
-                    Filtro = Filtro & " AND (CD_STATUS = 2 AND CD_STATUS_NFSE <> 4 AND (NR_PROTOCOLO_NFSE <> NULL OR NR_PROTOCOLO_NFSE <> '' )) "
+                    Filtro = Filtro & " AND (CD_STATUS = 2 AND (CD_STATUS_NFSE IS NULL OR CD_STATUS_NFSE <> 4) AND (NR_PROTOCOLO_NFSE <> NULL OR NR_PROTOCOLO_NFSE <> '' )) "
                 Else
                     Filtro = Filtro & " AND (CD_STATUS = 1 OR CD_STATUS = 2 OR CD_STATUS_NFSE = 4)"
                 End If
             End If
 
-            ' Only the final emission date is tested. When it is not a date, the default period
-            ' from Variaveis is used, so the emission date is always bounded.
-            If IsDate(txt_DtEmissao_Final.Text) Then
+            ' Both emission dates must be dates. Otherwise the default period from Variaveis is
+            ' used, so the emission date is always bounded.
+            If IsDate(txt_DtEmissao_Inicial.Text) And IsDate(txt_DtEmissao_Final.Text) Then
                 Filtro = Filtro & " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & Format$(CDate(txt_DtEmissao_Inicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format$(CDate(txt_DtEmissao_Final.Text), "yyyy-MM-dd") & "', 102))"
                 Fil_Contas_R_Ex = Fil_Contas_R_Ex & " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & Format$(CDate(txt_DtEmissao_Inicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format$(CDate(txt_DtEmissao_Final.Text), "yyyy-MM-dd") & "', 102))"
             Else
@@ -108,8 +108,8 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
             End If
 
             If IsNumeric(txt_NrInicial.Text) And IsNumeric(txt_NrFinal.Text) Then
-                Filtro = Filtro & " AND (NR_DOCUMENTO BETWEEN " & txt_NrInicial.Text & " AND " & txt_NrFinal.Text & ")"
-                Fil_Contas_R_Ex = Fil_Contas_R_Ex & " AND (NR_DOCUMENTO BETWEEN " & txt_NrInicial.Text & " AND " & txt_NrFinal.Text & ")"
+                Filtro = Filtro & " AND (NR_DOCUMENTO BETWEEN " & CDec(txt_NrInicial.Text).ToString(CultureInfo.InvariantCulture) & " AND " & CDec(txt_NrFinal.Text).ToString(CultureInfo.InvariantCulture) & ")"
+                Fil_Contas_R_Ex = Fil_Contas_R_Ex & " AND (NR_DOCUMENTO BETWEEN " & CDec(txt_NrInicial.Text).ToString(CultureInfo.InvariantCulture) & " AND " & CDec(txt_NrFinal.Text).ToString(CultureInfo.InvariantCulture) & ")"
             End If
 
             ' Every search is limited to the current company, whatever else is filled in.
