@@ -17,6 +17,8 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
 
     Private Sub Enviar_Email_NFe()
 
+        Dim listaNotasSelecionadasEnviar As List(Of DataGridViewRow) = Nothing
+
         Try
 
             ' An empty grid exits before the clear, so listaLancamentos keeps its previous
@@ -40,7 +42,7 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
 
             ' The selection is captured before the loop because the loop changes the X_TRANSMITIR
             ' ticks it would otherwise read.
-            Dim listaNotasSelecionadasEnviar = (From linha As DataGridViewRow In dgv_Nota.Rows
+            listaNotasSelecionadasEnviar = (From linha As DataGridViewRow In dgv_Nota.Rows
                     Where Not IsDBNull(linha.Cells("X_TRANSMITIR").Value) AndAlso CBool(linha.Cells("X_TRANSMITIR").Value)
                     Select linha).ToList()
 
@@ -179,6 +181,8 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
             Next
 
         Catch ex As Exception : Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            If listaNotasSelecionadasEnviar IsNot Nothing Then Call MarcarTransmitir(listaNotasSelecionadasEnviar)
         End Try
 
 
@@ -229,7 +233,7 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
                 For i = 0 To dgv_Nota.RowCount - 1
                     If Not IsDBNull(dgv_Nota.Rows(i).Cells("X_TRANSMITIR").Value) AndAlso dgv_Nota.Rows(i).Cells("X_TRANSMITIR").Value = True Then
 
-                        sb = EnviarDocumentosEdoc(CInt(dgv_Nota.Rows(i).Cells("CD_LANCAMENTO").Value), CInt(dgv_Nota.Rows(i).Cells("CD_CLIENTE").Value), dadosIntegracao, dgv_Nota.Rows(i).Cells("DT_EMISSAO").Value, dgv_Nota.Rows(i).Cells("NR_DOCUMENTO").Value)
+                        sb.Append(EnviarDocumentosEdoc(CInt(dgv_Nota.Rows(i).Cells("CD_LANCAMENTO").Value), CInt(dgv_Nota.Rows(i).Cells("CD_CLIENTE").Value), dadosIntegracao, dgv_Nota.Rows(i).Cells("DT_EMISSAO").Value, dgv_Nota.Rows(i).Cells("NR_DOCUMENTO").Value))
 
                     End If
                 Next
@@ -270,14 +274,14 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
 
                 ' Both commas and semicolons are accepted as address separators. Each address is
                 ' prepared separately.
-                Dim destinatarios = notaFiscal.email.Replace(",", ";").Split(";"c)
+                Dim destinatarios = notaFiscal.email.Replace(",", ";").Split(";"c).Select(Function(x) x.Trim()).Where(Function(x) x <> "").ToList()
 
                 For Each email In destinatarios
                     Dim usuarioEdoc As New UsuarioEdoc
                     usuarioEdoc.Email = email
                     usuarioEdoc.Nome = notaFiscal.nome.Replace("-", "")
 
-                    sb = integracaoEdoc.PrepararArquivosEnvio(dadosIntegracao, jsonRetorno, codigoLancamento, Codigo_Filial, codigoCliente, usuarioEdoc, dataEmissao, ObterDatasVencimento(codigoLancamento), numeroDocumento, notaFiscal.valorNota)
+                    sb.Append(integracaoEdoc.PrepararArquivosEnvio(dadosIntegracao, jsonRetorno, codigoLancamento, Codigo_Filial, codigoCliente, usuarioEdoc, dataEmissao, ObterDatasVencimento(codigoLancamento), numeroDocumento, notaFiscal.valorNota))
 
                 Next
 
@@ -301,6 +305,7 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
 
         Catch ex As Exception
             MsgBox("Houve um erro ao tentar cadastrar os documentos no Edoc, verifique os dados de configuração.", MsgBoxStyle.Information, "Atenção")
+            Return New Text.StringBuilder
         End Try
 
     End Function
