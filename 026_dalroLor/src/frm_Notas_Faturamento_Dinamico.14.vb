@@ -22,11 +22,11 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
                                        Vetor_X As Long)
 
         ' Expects a configuration row for the current company and branch. FirstOrDefault returns
-        ' Nothing when there is none, and UtilizaApi is then read from it. The value is read even
-        ' when integracaoPE sends the call down the first branch.
+        ' Nothing when there is none, and utilizaApi is then Nothing, so neither provider branch
+        ' is taken. The value is read even when integracaoPE sends the call down the first branch.
         Dim utilizaApi = RepositorioBaseEmpresarial.ObterInstancia.BuscarTodosPorQueryGerador(Of ConfiguracaoNfse)(String.Format("CD_EMPRESA = {0} AND CD_FILIAL = {1}",
                                                                                                                              Variaveis.Codigo_Empresa,
-                                                                                                                             Variaveis.Codigo_Filial)).FirstOrDefault().UtilizaApi
+                                                                                                                             Variaveis.Codigo_Filial)).FirstOrDefault()?.UtilizaApi
 
         ' integracaoPE is tested first, so it wins over any provider set in UtilizaApi. Only this
         ' branch writes to Vetor_Falha_NFe. The two provider branches below report through
