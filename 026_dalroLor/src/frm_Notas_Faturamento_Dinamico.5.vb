@@ -16,6 +16,7 @@ Imports System.Runtime.CompilerServices
 
 Imports Mivorio.Empresarial.Bibliotecas.Padronizacao_Campos
 Imports System.Data.Common
+Imports System.Collections.Generic
 Imports Newtonsoft.Json.Linq
 
 #End Region
@@ -29,7 +30,7 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
     ''' Offers the customer's open advance balance against the receivable instalments of the invoice
     ''' identified by codigoLancamentoNf. For each instalment it covers, it inserts a payment, posts
     ''' accounting entries and records the amount used. Any exception goes to Trata_Erros, and rows
-    ''' already written for earlier instalments are not removed here.
+    ''' already written for the instalments are rolled back.
     ''' </summary>
     Private Sub UtilizarSaldoAdiantamento(ByVal codigoLancamentoNf As Integer, ByVal codigoCliente As Integer, ByVal dateEmissao As String, ByVal numeroDocumento As String)
         Try
@@ -72,10 +73,14 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
 
             strSQL = String.Empty
 
-            ' The grouping returns one row per outgoing bank account, and only the first row's sum
-            ' is read. An empty result leaves the total at 0.
+            ' The grouping returns one row per outgoing bank account. Each account's used sum is
+            ' kept so its open balance can be worked out from the VL_ENTRADA rows below.
+            Dim Saidas_Por_Conta As New Dictionary(Of String, Double)
             If R_Adiantamentos_Cliente.RecordCount > 0 Then
-                Valor_Adto_Saida = R_Adiantamentos_Cliente.Fields("VL_SAIDA").Value
+                Do While Not R_Adiantamentos_Cliente.EOF
+                    Saidas_Por_Conta(R_Adiantamentos_Cliente.Fields("CD_CONTA_CORRENTE_SAIDA").Value.ToString) = CDbl(R_Adiantamentos_Cliente.Fields("VL_SAIDA").Value)
+                    R_Adiantamentos_Cliente.MoveNext()
+                Loop
             End If
 
             ' An ADODB recordset has to be closed before it is opened again with another query.
@@ -93,8 +98,20 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
 
             strSQL = String.Empty
 
+            ' The recordset stops on the first account with an open balance, so the amounts and
+            ' the account read later belong together. With none, the totals stay at 0.
             If R_Adiantamentos_Cliente.RecordCount > 0 Then
-                Valor_Adto_Entrada = R_Adiantamentos_Cliente.Fields("VL_ENTRADA").Value
+                Do While Not R_Adiantamentos_Cliente.EOF
+                    Dim Conta_Adto As String = R_Adiantamentos_Cliente.Fields("CD_CONTA_CORRENTE_SAIDA").Value.ToString
+                    Dim Saida_Conta As Double = 0
+                    If Saidas_Por_Conta.ContainsKey(Conta_Adto) Then Saida_Conta = Saidas_Por_Conta(Conta_Adto)
+                    If Round(CDbl(R_Adiantamentos_Cliente.Fields("VL_ENTRADA").Value) - Saida_Conta, 2) > 0 Then
+                        Valor_Adto_Entrada = R_Adiantamentos_Cliente.Fields("VL_ENTRADA").Value
+                        Valor_Adto_Saida = Saida_Conta
+                        Exit Do
+                    End If
+                    R_Adiantamentos_Cliente.MoveNext()
+                Loop
             End If
 
             ' The amounts are held as strings, so this subtraction and the comparisons below rely
@@ -125,9 +142,9 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
                                      "Deseja usar o saldo de adiantamento?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = 6 Then
 
                                 ' This reads the recordset from the VL_ENTRADA query, which is
-                                ' still open, so it must stay open until here. Only the first
-                                ' row's account is used, and every payment and advance row below
-                                ' is booked against it.
+                                ' still open, so it must stay open until here. It stands on the
+                                ' row of the account whose balance was offered, and every payment
+                                ' and advance row below is booked against it.
                                 Conta_Bancaria_Debitar = R_Adiantamentos_Cliente.Fields("CD_CONTA_CORRENTE_SAIDA").Value
 
                                 Dim Conta_Contabil As String = ""
@@ -178,6 +195,7 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
                                         ' them. Instalments left when the balance reaches 0 stay
                                         ' open, and an advance larger than the invoice total keeps
                                         ' its excess as open balance.
+                                        If Transacao_Iniciar(Me) = False Then Exit Sub
                                         Do While Not Rstemp.EOF
                                             If Valor_Utilizar > 0 Then
 
@@ -309,6 +327,7 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
                                             End If
                                             Rstemp.MoveNext()
                                         Loop
+                                        If Transacao_Finalizar(Me) = False Then Exit Sub
                                     Else
                                         MsgBox("Saldo de Adiantamento não pode ser Utilizado!" & vbNewLine & "Entidade não Possui Nenhuma Conta Contábil Vinculada.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                                     End If
@@ -327,6 +346,7 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
             R_Adiantamentos_Cliente = Nothing
 
         Catch ex As Exception
+            Call Transacao_Cancelar(Me)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
