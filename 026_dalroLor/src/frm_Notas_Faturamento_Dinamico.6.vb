@@ -136,7 +136,7 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
                     )
                 End If
 
-                If nota IsNot Nothing AndAlso produtos.VFCPUFDEST > 0 Then
+                If nota IsNot Nothing AndAlso produtos IsNot Nothing AndAlso produtos.VFCPUFDEST > 0 Then
                     construtor.AppendLine(
                         $"Valor do ICMS relativo Fundo Combate Pobreza (FCP) da UF destino: {Replace(Format(CDbl(produtos.VFCPUFDEST), "0.00"), ",", ".")}"
                     )
@@ -308,6 +308,7 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
             Procedures.GravarMD5($"CD_LANCAMENTO = {Cod_Lancamento_NF}", "TBL_NOTAS_FATURAMENTO", "")
             Documento_NotaFiscal_Numero = CByte(Nr_Sequencia)
         Catch ex As Exception
+            Trata_Erros(ex.Message & Constants.vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
             Nr_Sequencia = 0
             Documento_NotaFiscal_Numero = CByte(Nr_Sequencia)
         End Try
