@@ -9,7 +9,7 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
 	''' </summary>
 	Private Function Documento_Status(ByVal Cod_Lancamento_NF As String) As Byte
 
-            Dim RsTitulos As ADODB.Recordset
+            Dim RsTitulos As ADODB.Recordset = Nothing
             Dim SQL As String
 
 		Try
@@ -37,6 +37,9 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
 		Catch Ex As Exception
 			Call Trata_Erros(Ex.Message & vbCrLf & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 			Exit Function
+		Finally
+			If RsTitulos IsNot Nothing AndAlso (RsTitulos.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then RsTitulos.Close()
+			RsTitulos = Nothing
 		End Try
 
 	End Function
