@@ -91,6 +91,7 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
                                 linhaGrid.DefaultCellStyle.BackColor = Color.LightCoral
                                 mensagensErro.AppendLine(oBj_Nfe.Erros.ToString)
                                 Cursor = Cursors.Default
+                                RegistrarFalhaValidacao(linhaGrid, mensagensErro)
                                 Return False
                             End If
                         End If
@@ -168,6 +169,7 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
                         If dadosIntegracao?.integrarAutomaticamente Then
                             retornosEDoc.AppendLine(EnviarEDoc(Cod_Lancamento_NF, cdCliente))
                         End If
+                        listaErros = retornosEDoc
                         Return True
                     Else
                         If X_Retransmissao Then
@@ -211,9 +213,9 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
 
                     If chaveNFCom = "" Then
 
-                        Dim Nr_Serie_Nota As String = Busca_Campo_Tabela(MethodBase.GetCurrentMethod().Name, Me.Name, "NR_SERIE_DANFE", "TBL_EMPRESAS_FILIAIS_SERIE_NOTAS", "CD_SERIE = " & txt_SerieNF.Text)
+                        Dim Nr_Serie_Nota As String = Busca_Campo_Tabela(MethodBase.GetCurrentMethod().Name, Me.Name, "NR_SERIE_DANFE", "TBL_EMPRESAS_FILIAIS_SERIE_NOTAS", "CD_SERIE = " & CLng(txt_SerieNF.Text))
 
-                        Dim NrCnpj As String = Busca_Campo_Tabela(MethodBase.GetCurrentMethod().Name, Me.Name, "NR_CPFCNPJ", "TBL_ENTIDADES", "CD_ENTIDADE = ( SELECT CD_ENTIDADE FROM TBL_EMPRESAS_FILIAIS WHERE CD_FILIAL = " & txt_Filial.Text & ")")
+                        Dim NrCnpj As String = Busca_Campo_Tabela(MethodBase.GetCurrentMethod().Name, Me.Name, "NR_CPFCNPJ", "TBL_ENTIDADES", "CD_ENTIDADE = ( SELECT CD_ENTIDADE FROM TBL_EMPRESAS_FILIAIS WHERE CD_FILIAL = " & CLng(txt_Filial.Text) & ")")
 
                         chaveNFCom = oBj_Nfe.ChaveAcesso_NFE_3_10(oBj_Nfe.UF_N(frm_Principal.st_UF.Text),
                                                      Mid(Year(linhaGrid.Cells!DT_EMISSAO.Value), 3, 2),
@@ -236,6 +238,8 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
                            "\NFCom\Assinadas\NFCom" & Chave & "-nfe_sign.xml",
                            oBj_Nfe.GetSchemaNFCom("nfcom"), 8) = False Then
                             Cursor.Current = Cursors.Default
+                            linhaGrid.DefaultCellStyle.BackColor = Color.LightCoral
+                            mensagensErro.AppendLine(oBj_Nfe.Erros.ToString)
                         End If
 
                     End If
@@ -264,6 +268,7 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
                     Dim RPS = ObterNotaTransmitir(Cod_Lancamento_NF, Ds_Software_NFSE, cdRaisMunicipioInt)
 
                     If (RPS Is Nothing) Then
+                        Loading_Fim()
                         Return False
                     End If
 
@@ -578,7 +583,7 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
                                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
                             End With
 
-                            Ds_Sql = "SELECT ISNULL(NR_LOTE_NFSE,0) AS NR_LOTE_NFSE FROM DBO.TBL_EMPRESAS_FILIAIS_SERIE_NOTAS WHERE (CD_SERIE = " & txt_SerieNF.Text & ") AND (CD_EMPRESA = " & Codigo_Empresa & ") AND (CD_FILIAL = " & Codigo_Filial & ")"
+                            Ds_Sql = "SELECT ISNULL(NR_LOTE_NFSE,0) AS NR_LOTE_NFSE FROM DBO.TBL_EMPRESAS_FILIAIS_SERIE_NOTAS WHERE (CD_SERIE = " & CLng(txt_SerieNF.Text) & ") AND (CD_EMPRESA = " & Codigo_Empresa & ") AND (CD_FILIAL = " & Codigo_Filial & ")"
 
                             Abrir_RecordSet(MethodBase.GetCurrentMethod().Name, Me.Name, 0, oDs_Recordset, Ds_Sql)
 
@@ -586,7 +591,7 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
 
                             CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO SET NR_LOTE_NFSE = " & oDs_Recordset.Fields("NR_LOTE_NFSE").Value + 1 & " WHERE (CD_LANCAMENTO = " & Cod_Lancamento_NF & ")")
 
-                            CnBanco.Execute("UPDATE DBO.TBL_EMPRESAS_FILIAIS_SERIE_NOTAS SET NR_LOTE_NFSE = " & oDs_Recordset.Fields("NR_LOTE_NFSE").Value + 1 & " WHERE (CD_SERIE = " & txt_SerieNF.Text & ") AND (CD_EMPRESA = " & Codigo_Empresa & ") AND (CD_FILIAL = " & Codigo_Filial & ")")
+                            CnBanco.Execute("UPDATE DBO.TBL_EMPRESAS_FILIAIS_SERIE_NOTAS SET NR_LOTE_NFSE = " & oDs_Recordset.Fields("NR_LOTE_NFSE").Value + 1 & " WHERE (CD_SERIE = " & CLng(txt_SerieNF.Text) & ") AND (CD_EMPRESA = " & Codigo_Empresa & ") AND (CD_FILIAL = " & Codigo_Filial & ")")
 
                             ' Grava Rastreabilidade dos Dados
 
@@ -614,6 +619,7 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
 
                                         linhaGrid.DefaultCellStyle.BackColor = Color.LightCoral
                                         mensagensErro.AppendLine(oBj_NfSe.Erros)
+                                        RegistrarFalhaValidacao(linhaGrid, mensagensErro)
 
                                         Return False
 
@@ -647,6 +653,7 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
 
                                                 linhaGrid.DefaultCellStyle.BackColor = Color.LightCoral
                                                 mensagensErro.AppendLine(oBj_NfSe.Erros)
+                                                RegistrarFalhaValidacao(linhaGrid, mensagensErro)
                                                 Return False
 
                                             End If
@@ -654,6 +661,7 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
                                         Catch ex As Exception
 
                                             MsgBox("Ocorreu um problema ao salvar o xml na base de dados.", MsgBoxStyle.Information, "Atenção")
+                                            Throw
 
                                         End Try
 
@@ -827,6 +835,7 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
                                             mensagensErro.AppendLine(oBj_NfSe.Erros)
                                             Cursor = Cursors.Default
                                             Loading_Fim()
+                                            RegistrarFalhaValidacao(linhaGrid, mensagensErro)
                                             Return False
 
                                         End If
@@ -883,6 +892,8 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
                                                               "\NFSe\Schemas\" & uf & "\" & ds_Arquivo_Schema & ".xsd", Ds_Software_NFSE, 1) Then
                                         linhaGrid.DefaultCellStyle.BackColor = Color.LightCoral
                                         mensagensErro.AppendLine(oBj_NfSe.Erros)
+                                        Loading_Fim()
+                                        RegistrarFalhaValidacao(linhaGrid, mensagensErro)
 
                                         Return False
 
@@ -938,7 +949,10 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
                 If nfseTransmitida Then
                     retornosEDoc.AppendLine(EnviarEDoc(Cod_Lancamento_NF, cdCliente))
                 End If
-                Return True
+                If String.IsNullOrEmpty(mensagensErro.ToString()) Then
+                    listaErros = retornosEDoc
+                    Return True
+                End If
             End If
 
             listaErros = retornosEDoc
@@ -967,5 +981,14 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
         Dim valorParametro As Object = If(valor Is Nothing, CObj(DBNull.Value), CObj(valor))
         Return cmd.CreateParameter(nome, ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, tamanho, valorParametro)
     End Function
+
+    Private Shared Sub RegistrarFalhaValidacao(linhaGrid As DataGridViewRow, mensagensErro As StringBuilder)
+        If linhaGrid.Cells!DS_ESPECIE_NF.Value = "NF/NFE" Then
+            linhaGrid.Cells!BTN_VISUALIZAR_FALHA_VALIDACAO.Value = $"Falha NF-e"
+        ElseIf linhaGrid.Cells!DS_ESPECIE_NF.Value = "NFSE" Then
+            linhaGrid.Cells!BTN_VISUALIZAR_FALHA_VALIDACAO.Value = $"Falha NFS-e"
+        End If
+        linhaGrid.Cells!DS_ERRO_VALIDACAO.Value = mensagensErro.ToString()
+    End Sub
 
 End Class
