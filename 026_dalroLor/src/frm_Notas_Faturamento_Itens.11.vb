@@ -70,7 +70,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
             End If
 
             If Not IsNumeric(txt_Produto.Text) Then
-                txt_Produto.Text = 0
+                ol_CodigoProduto = 0
             Else
                 ol_CodigoProduto = txt_Produto.Text
             End If
@@ -255,6 +255,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
     End Sub
 
     Private Sub Get_Condicao_Especial()
+        Dim Result_Condicao As ADODB.Recordset = Nothing
         Try
             If Not IsNumeric(txt_Produto.Text) Then Exit Sub
 
@@ -285,7 +286,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
             st_Status.Text = "Aguarde... Condições Especiais Produto."
             System.Windows.Forms.Application.DoEvents()
 
-            Dim Result_Condicao As New ADODB.Recordset
+            Result_Condicao = New ADODB.Recordset
             Dim strSQL As String
 
             With Result_Condicao
@@ -357,6 +358,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
 
             st_Status.Text = "Pronto."
         Catch Ex As Exception
+            If Result_Condicao IsNot Nothing AndAlso Result_Condicao.State = ADODB.ObjectStateEnum.adStateOpen Then Result_Condicao.Close()
             Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
 
