@@ -360,6 +360,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
                                 frm_Chamou = Me.Name & "_Valor_Margem"
                                 Centra_Pesquisa_Sem_Maximizar(frm_Autoriza_Credito)
                                 If X_Autorizou_Credito = True Then
+                                    .Close()
                                     Return True
                                 End If
                             End If
@@ -385,6 +386,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
                                 txt_Produto.Focus()
                             End If
 
+                            .Close()
                             Return False
 
                         End If
@@ -420,6 +422,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
                                     frm_Chamou = Me.Name & "_Valor_Margem"
                                     Centra_Pesquisa_Sem_Maximizar(frm_Autoriza_Credito)
                                     If X_Autorizou_Credito = True Then
+                                        .Close()
                                         Return True
                                     End If
                                 End If
@@ -440,6 +443,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
                                     txt_Produto.Focus()
                                 End If
 
+                                .Close()
                                 Return False
 
                             End If
@@ -504,6 +508,10 @@ Partial Public Class frm_Notas_Faturamento_Itens
                     st_Status.Text = "Aguarde... Pesquisando SubGrupo do Material Atual."
                     Application.DoEvents()
                     CD_Subgrupo = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Name, "CD_SUBGRUPO", "TBL_MATERIAIS", "CD_MATERIAL = " & Cod_Material, "", "")
+                    If Not IsNumeric(CD_Subgrupo) Then
+                        st_Status.Text = "Pronto."
+                        Return True
+                    End If
 
                     ' Every grid row is compared, one query per row.
                     For Nr_Contador = 0 To dgv_Detalhamento.RowCount - 1
@@ -511,6 +519,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
                         st_Status.Text = "Aguarde... Pesquisando SubGrupo dos Outros Materiais."
                         Application.DoEvents()
                         CD_Subgrupo_Item = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Name, "CD_SUBGRUPO", "TBL_MATERIAIS", "CD_MATERIAL = " & dgv_Detalhamento.Rows(Nr_Contador).Cells("CD_MATERIAL").Value, "", "")
+                        If Not IsNumeric(CD_Subgrupo_Item) Then Continue For
 
                         st_Status.Text = "Aguarde... Pesquisando Regras do SubGrupo."
                         Application.DoEvents()
