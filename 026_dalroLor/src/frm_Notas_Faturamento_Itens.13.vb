@@ -112,6 +112,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
             End With
             X_Sql = "SELECT CD_LANCAMENTO, CD_ITEM, CD_MATERIAL, CD_CME FROM DBO.TBL_NOTAS_FATURAMENTO_ITENS WHERE CD_LANCAMENTO = " & X_Lancamento
             Call Procedures.Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, X_Rst, X_Sql)
+            Try
             X_Sql = String.Empty
             If X_Rst.RecordCount > 0 Then
                 Do While Not X_Rst.EOF
@@ -132,7 +133,9 @@ Partial Public Class frm_Notas_Faturamento_Itens
                 ' Grava MD5
                 Call Procedures.GravarMD5(String.Format("CD_LANCAMENTO = {0}", X_Lancamento), "TBL_NOTAS_FATURAMENTO_ITENS", "")
             End If
-            X_Rst.Close()
+            Finally
+                If X_Rst.State = ADODB.ObjectStateEnum.adStateOpen Then X_Rst.Close()
+            End Try
             X_Rst = Nothing
             '-----------------------------------------------------------------------------------------------------------------------------
             ' Processo para recalcular o Total da Nota de Faturamento
@@ -191,6 +194,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
             End With
             X_Sql = "SELECT CD_LANCAMENTO, CD_ITEM, CD_MATERIAL, CD_CME FROM DBO.TBL_NOTAS_FATURAMENTO_ITENS WHERE CD_LANCAMENTO = " & X_Lancamento
             Call Procedures.Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, X_Rst, X_Sql)
+            Try
             X_Sql = String.Empty
             If X_Rst.RecordCount > 0 Then
                 Do While Not X_Rst.EOF
@@ -209,7 +213,9 @@ Partial Public Class frm_Notas_Faturamento_Itens
                 ' Grava MD5
                 Call Procedures.GravarMD5(String.Format("CD_LANCAMENTO = {0}", X_Lancamento), "TBL_NOTAS_FATURAMENTO_ITENS", "")
             End If
-            X_Rst.Close()
+            Finally
+                If X_Rst.State = ADODB.ObjectStateEnum.adStateOpen Then X_Rst.Close()
+            End Try
             X_Rst = Nothing
             '-----------------------------------------------------------------------------------------------------------------------------
             ' Processo para recalcular o Total da Nota de Faturamento
