@@ -242,6 +242,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
     Private Sub txt_Vendedor_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
         Dim X_Consulta As String
         Const _Tabela As String = "DBO.SEL_VENDEDORES_PESQUISA_SIMPLIFICADA"
+        Dim TbGeral As ADODB.Recordset = Nothing
 
         '// Atualizar Labels de saldo Vendedor
         Call Procedures.ConfigurarLabelToolTipSaldoFlex(txt_Vendedor.Text, lbkSaldoVendedor, toolTipParaLabel)
@@ -259,7 +260,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
                 ' This lets the status text repaint before the query blocks the screen.
                 Application.DoEvents()
 
-                Dim TbGeral As ADODB.Recordset = New ADODB.Recordset
+                TbGeral = New ADODB.Recordset
                 With TbGeral
 
                     .ActiveConnection = CnBanco
@@ -323,6 +324,8 @@ Partial Public Class frm_Notas_Faturamento_Itens
             End If
 
         Catch ex As Exception
+            If TbGeral IsNot Nothing AndAlso (TbGeral.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then TbGeral.Close()
+            TbGeral = Nothing
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
