@@ -291,6 +291,8 @@ Partial Public Class frm_Notas_Faturamento_Itens
                     Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, Rst_Retorno, Cmd)
                     Cmd = String.Empty
 
+                    Try
+
                     If .RecordCount = 0 Then
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_Lote, "Nenhum Registro Encontrado com este Código.", Windows.Forms.ErrorIconAlignment.MiddleLeft)
                         ' Cancelling keeps the focus on txt_Lote until an existing lot code is
@@ -306,7 +308,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
                             PesquisaLoteAnterior(CInt(txt_DescCampo))
                         End If
 
-                        lbl_Lote.Text = Rst_Retorno.Fields("DS_LOTE").Value
+                        lbl_Lote.Text = If(IsDBNull(Rst_Retorno.Fields("DS_LOTE").Value), "", Rst_Retorno.Fields("DS_LOTE").Value)
 
                         Dim descricaoLote As String = If(IsDBNull(Rst_Retorno.Fields("DS_LOTE").Value), "", Rst_Retorno.Fields("DS_LOTE").Value)
                         Dim codigoSafra As String = If(IsDBNull(Rst_Retorno.Fields("CD_SAFRA").Value), "", Rst_Retorno.Fields("CD_SAFRA").Value)
@@ -342,7 +344,11 @@ Partial Public Class frm_Notas_Faturamento_Itens
 
                     End If
 
-                    .Close()
+                    Finally
+                        If .State = ObjectStateEnum.adStateOpen Then
+                            .Close()
+                        End If
+                    End Try
                 End With
 
                 Rst_Retorno = Nothing
