@@ -17,6 +17,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
         Dim Impostos_Produtos As Impostos_Produtos
         Dim DsQuantidade As String
         Dim PorExecutarFichaTecnica As Boolean = False
+        Dim Rec_Geral As ADODB.Recordset = Nothing
 
         Try
 
@@ -63,7 +64,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
                 System.Windows.Forms.Application.DoEvents()
 
                 Dim SQL As String = ""
-                Dim Rec_Geral As ADODB.Recordset = New ADODB.Recordset
+                Rec_Geral = New ADODB.Recordset
                 Dim BM_TEM_ITENS As Boolean = False
 
                 Dim Rs As ADODB.Recordset = New ADODB.Recordset
@@ -267,6 +268,10 @@ Partial Public Class frm_Notas_Faturamento_Itens
             ' Errors are reported with the method name and the form, and the method still returns
             ' the flag below.
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            If Rec_Geral IsNot Nothing AndAlso (Rec_Geral.State And ObjectStateEnum.adStateOpen) <> 0 Then
+                Rec_Geral.Close()
+            End If
         End Try
 
         Return PorExecutarFichaTecnica
