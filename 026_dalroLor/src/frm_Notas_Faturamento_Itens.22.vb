@@ -34,7 +34,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
 
     Private Function ObterValorUnitarioSt(Optional cdProduto As Integer = 0) As Decimal
         Dim aValorUnitarioSt As New ValorUnitarioSt()
-        aValorUnitarioSt.callObterValorUnitarioStNotaFaturamento(CInt(ed_Lancamento.Text), CInt(txt_Produto.Text))
+        Return aValorUnitarioSt.callObterValorUnitarioStNotaFaturamento(CInt(ed_Lancamento.Text), If(cdProduto = 0, CInt(txt_Produto.Text), cdProduto))
     End Function
 
     Private Sub AtualizarValorUnitarioSt()
@@ -95,8 +95,8 @@ Partial Public Class frm_Notas_Faturamento_Itens
     End Sub
 
     Private Sub txt_TabelaContabil_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_TabelaContabil.Validating
+        Dim _Resultado As Recordset = Nothing
         Try
-            Dim _Resultado As Recordset
             Dim _Comando As String
             Dim _Recordset As Recordset
 
@@ -156,6 +156,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
                 Provider_Erro(frm_Principal.ErrorProvider, txt_TabelaContabil)
             End If
         Catch ex As Exception
+            If _Resultado IsNot Nothing AndAlso (_Resultado.State And CInt(ObjectStateEnum.adStateOpen)) <> 0 Then _Resultado.Close()
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
     End Sub
@@ -279,6 +280,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
 
             Dim tela As frmPesquisaPadraoPraticagem = New frmPesquisaPadraoPraticagem(parametros)
             tela.ShowDialog()
+            tela.Dispose()
 
             If Codigo_Pesquisado > 0 Then
                 With _bancoContexto
