@@ -49,6 +49,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
     Private Sub AtualizarTotalRetencaoNota()
         frm_Principal.st_Status.Text = "Aguarde... Atualizando Retenções."
         Application.DoEvents()
+        Dim Rscalc As New ADODB.Recordset
 
         Try
 
@@ -59,7 +60,6 @@ Partial Public Class frm_Notas_Faturamento_Itens
             Dim QuintaRetencao As Decimal
             Dim SextaRetencao As Decimal = 0
             Dim AliquotaIrrfNotaFiscal As Decimal = CDec(Busca_Campo_Tabela("", "", "PR_IRRF_NOTA_FISCAL", "TBL_IMPOSTOS", "CD_EMPRESA = " & Codigo_Empresa, "", ""))
-            Dim Rscalc As New ADODB.Recordset
             Dim SQLCALC As String
             Dim ValorTotalItensNaoRetidos As Decimal
             With Rscalc
@@ -144,7 +144,8 @@ Partial Public Class frm_Notas_Faturamento_Itens
 
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
-
+            If Rscalc IsNot Nothing AndAlso Rscalc.State <> 0 Then Rscalc.Close()
+            frm_Principal.st_Status.Text = "Pronto."
         End Try
     End Sub
 
