@@ -76,11 +76,10 @@ Partial Public Class frm_Notas_Faturamento_Itens
 
             Dim material = _materialRepositorio.BuscarMaterial(codigoMaterial)
 
-            ' First() throws when the launch has no item rows, and the handler then makes the
-            ' result False.
+            ' FirstOrDefault() returns Nothing when the launch has no item rows.
             Dim notaFiscalItens As Tabelas.NotaFiscalItens = _bancoContexto.BuscarTodosRegistros(Of Tabelas.NotaFiscalItens)().
                                                                             Where(Function(x) x.CodigoLancamento = ed_Lancamento.Text).
-                                                                            First()
+                                                                            FirstOrDefault()
             ' Control is required when the material is a weapon or uses serial-number control.
             produtoControleArmamento = material.ControleArmamento = Entities.Materiais.TipoControleArmamento.Arma OrElse material.UsarControleNumeroSerie
         Catch ex As Exception
