@@ -356,6 +356,8 @@ Partial Public Class frm_Notas_Faturamento_Itens
 
             ValidarCamposEstornoCredito()
 
+            Loading_Fim(False)
+
             ' Set only on success. After an error the main status bar keeps its "Aguarde..." text.
             frm_Principal.st_Status.Text = "Pronto."
 
