@@ -267,7 +267,7 @@ Public Class frm_Notas_Faturamento_Itens_Dados_Adicionais
                     Exit Sub
                 Else
                     Call Loading_Inicia(False)
-                    Call Deleta_Dados("TBL_NOTAS_FATURAMENTO_ITENS", "(CD_ENTIDADE = " & lbl_Cod.Text & ")")
+                    Executar_Consulta("UPDATE DBO.TBL_NOTAS_FATURAMENTO_ITENS SET DS_PEDIDO_COMPRA_NFE = NULL, NR_ITEM_ORDEM_COMPRA = NULL WHERE CD_ID = ?", CLng(lbl_ID.Text))
                 End If
             Else
                 If (MsgBox("Cancelar Cadastro?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = MsgBoxResult.No) Then
@@ -609,6 +609,8 @@ Public Class frm_Notas_Faturamento_Itens_Dados_Adicionais
             '==== FAZ A LOCALIZAÇÃO DO CADASTROS ====
             Codigo_Pesquisado = lbl_ID.Text
             Localizar()
+            'Guarda os Dados Originais para Comparação e Controle de LOG's...
+            Vetor_Dados_Anterior = Carrega_Vetor_Dados_Tela(Me)
 
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
