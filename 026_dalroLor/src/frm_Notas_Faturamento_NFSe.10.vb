@@ -11,6 +11,8 @@ Imports dalroLor.Variaveis
 Partial Public Class frm_Notas_Faturamento_NFSe
     Inherits System.Windows.Forms.Form
 
+    Private X_Gerou_Parcelas_Duplicata As Boolean = False
+
 #Region "Procedures"
 
     ''' <summary>
@@ -60,23 +62,27 @@ Partial Public Class frm_Notas_Faturamento_NFSe
 
                         If X_Gravou_XML_FTP Then
                             Cursor.Current = Cursors.Default
+                            .Close()
                             Exit Sub
                         Else
                             If IsDBNull(.Fields("DS_ENDERECO_FTP_NFE").Value) Then
                                 MsgBox("Endereço FTP para Gravar Arquivos NF-e não está Configurado para a Filial Atual!" & vbNewLine & "Não é Possível Gravar/Disponibilizar o XML NF-e OnLine." & vbNewLine & "Verifique o Cadastro da Filial.", vbExclamation + vbOKOnly, My.Application.Info.Title)
                                 Cursor.Current = Cursors.Default
+                                .Close()
                                 Exit Sub
                             End If
 
                             If IsDBNull(.Fields("DS_USUARIO_FTP").Value) Then
                                 MsgBox("Usuário FTP para Gravar Arquivos NF-e não está Configurado para a Filial Atual!" & vbNewLine & "Não é Possível Gravar/Disponibilizar o XML NF-e OnLine." & vbNewLine & "Verifique o Cadastro da Filial.", vbExclamation + vbOKOnly, My.Application.Info.Title)
                                 Cursor.Current = Cursors.Default
+                                .Close()
                                 Exit Sub
                             End If
 
                             If IsDBNull(.Fields("DS_SENHA_FTP").Value) Then
                                 MsgBox("Senha FTP para Gravar Arquivos NF-e não está Configurado para a Filial Atual!" & vbNewLine & "Não é Possível Gravar/Disponibilizar o XML NF-e OnLine." & vbNewLine & "Verifique o Cadastro da Filial.", vbExclamation + vbOKOnly, My.Application.Info.Title)
                                 Cursor.Current = Cursors.Default
+                                .Close()
                                 Exit Sub
                             End If
 
@@ -130,18 +136,20 @@ Partial Public Class frm_Notas_Faturamento_NFSe
 
                             Try
                                 'Obtém o gravador usado para fazer upload do arquivo
-                                Dim Ftp_Stream As Stream = ftp.GetRequestStream
+                                Using Ftp_Stream As Stream = ftp.GetRequestStream
 
-                                'Grava o conteúdo do arquivo no request stream para fazer upload.
-                                Ftp_Stream.Write(buffer, 0, buffer.Length)
-                                Ftp_Stream.Close()
-                                Ftp_Stream.Dispose()
+                                    'Grava o conteúdo do arquivo no request stream para fazer upload.
+                                    Ftp_Stream.Write(buffer, 0, buffer.Length)
+                                End Using
                             Catch ex As WebException
                                 If ex.Message.ToString.IndexOf("File unavailable") >= 0 Then
                                     MsgBox("Pasta não Está Configurada no FTP para o Cliente/Entidade Atual!" & vbNewLine & "Não é Possível Disponibilizar o Arquivo XML/NF-e no FTP." & vbNewLine & "Erro Original: " & ex.Message, vbExclamation + vbOKOnly, My.Application.Info.Title)
                                 Else
                                     MsgBox("Não é Possível Disponibilizar o Arquivo XML/NF-e no FTP" & vbNewLine & "Motivo: " & ex.Message, vbExclamation + vbOKOnly, My.Application.Info.Title)
                                 End If
+                                .Close()
+                                frm_Principal.st_Status.Text = "Pronto."
+                                Cursor.Current = Cursors.Default
                                 Exit Sub
                             End Try
 
@@ -190,6 +198,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
 
                 If .Fields("X_DUPLICATA").Value = False Then
                     MsgBox("Não é Permitida a Impressão de Duplicata para a Carteira:" & Chr(13) & Trim(txt_Carteira.Text) & " - " & lbl_Carteira.Text, vbExclamation + vbOKOnly, My.Application.Info.Title)
+                    .Close()
                     Exit Sub
                 End If
 
@@ -204,6 +213,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
             frm_Chamou = Me.Name & "_Duplicata"
             Centra_Pesquisa_Sem_Maximizar(frm_Configuracoes_Impressao)
             Gera_Parcelas_Duplicata()
+            If Not X_Gerou_Parcelas_Duplicata Then Exit Sub
 
             Ds_Formula_Relatorio = "{TMP_DUPLICATA.CD_LANCAMENTO} = " & lbl_Cod.Text & " And {TMP_DUPLICATA.CD_USUARIO} = " & Codigo_Usuario
 
@@ -215,6 +225,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
 
     Private Sub Gera_Parcelas_Duplicata()
         Try
+            X_Gerou_Parcelas_Duplicata = True
             Dim X_SQL As String
             Dim Rst_Recordset As New ADODB.Recordset
 
@@ -267,6 +278,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+            X_Gerou_Parcelas_Duplicata = False
         End Try
     End Sub
 
