@@ -115,6 +115,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
                 Application.DoEvents()
 
                 Dim _ConfigEmpresa As Boolean = Funcoes.Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "X_USA_CONTA_CTB_MATRIZ_FILIAL", "TBL_EMPRESAS", "CD_EMPRESA = " & Variaveis.Codigo_Empresa, "", "")
+                If _ConfigEmpresa AndAlso Trim(_CPF_CNPJ) = "" Then Return _Retorno
 
                 frm_Principal.st_Status.Text = "Aguarde... Buscando Conta Contábil do Cliente."
                 Application.DoEvents()
