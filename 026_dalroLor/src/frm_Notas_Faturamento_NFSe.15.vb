@@ -77,14 +77,15 @@ Partial Public Class frm_Notas_Faturamento_NFSe
                 Sql = String.Empty
 
                 If .RecordCount > 0 Then
-                    MsgBox("REGISTRO DUPLICADO." & vbCr & "Deseja Visualizar o Lançamento?", MsgBoxStyle.Information, My.Application.Info.Title)
-                    Application.DoEvents()
+                    If MsgBox("REGISTRO DUPLICADO." & vbCr & "Deseja Visualizar o Lançamento?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, My.Application.Info.Title) = MsgBoxResult.Yes Then
+                        Application.DoEvents()
 
-                    If txt_Codigo.Enabled Then txt_Codigo.Focus()
-                    Codigo_Pesquisado = CLng(.Fields("CD_LANCAMENTO").Value)
-                    Call Localizar()
+                        If txt_Codigo.Enabled Then txt_Codigo.Focus()
+                        Codigo_Pesquisado = CLng(.Fields("CD_LANCAMENTO").Value)
+                        Call Localizar()
+                    End If
                 Else
-                    .Close() : TbDuplicidade = Nothing : Exit Sub
+                    .Close() : TbDuplicidade = Nothing : frm_Principal.st_Status.Text = "Pronto." : Exit Sub
                 End If
                 .Close()
             End With
