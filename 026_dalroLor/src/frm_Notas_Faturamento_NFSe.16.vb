@@ -40,6 +40,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
 	''' reprocessing follow after it.
 	''' </summary>
 	Private Sub Copiar_Registro()
+		Dim TbNotaFaturamentoItens As ADODB.Recordset = Nothing
 		Try
 			' lbl_Cod.Text is concatenated into every statement below as the source key and passed
 			' through CInt, so a non-numeric value must stop here.
@@ -199,7 +200,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
 			Codigo_Pesquisado = Busca_Identity("TBL_NOTAS_FATURAMENTO")
 
 			' Copiar Itens da Nota
-			Dim TbNotaFaturamentoItens As New ADODB.Recordset
+			TbNotaFaturamentoItens = New ADODB.Recordset
 
 			' A client-side cursor makes RecordCount return the real row count. A server-side
 			' forward-only cursor can report -1, and the RecordCount checks below would then skip
@@ -661,6 +662,14 @@ Partial Public Class frm_Notas_Faturamento_NFSe
 		Catch EPeriodocontabil As PeriodoContabilFechadoExcecao
 			MsgBox(EPeriodocontabil.Message, MsgBoxStyle.Information, My.Application.Info.Title)
 		Catch ex As Exception
+			Try
+				If TbNotaFaturamentoItens IsNot Nothing AndAlso TbNotaFaturamentoItens.State = 1 Then
+					TbNotaFaturamentoItens.Close()
+				End If
+			Catch
+			End Try
+			TbNotaFaturamentoItens = Nothing
+
 			' The rollback has its own Try so that a failure there does not hide the original
 			' error reported below.
 			Try
