@@ -400,13 +400,9 @@ Partial Public Class frm_Notas_Faturamento_NFSe
                     X_Gravar = True
                 End If
 
-                ' ObterNumeroDocumento only extracts a value for 3502804. For any other code it
-                ' returns an empty string, and the next check then stops the process.
-                If conexaoDoc.Documento.CodigoMunicipio <> 3502804 Then
-                    numeroNFSE = ObterNumeroDocumento(conexaoDoc.Documento.XmlEnviar, conexaoDoc.Documento.CodigoMunicipio)
-                End If
-
-                If String.IsNullOrWhiteSpace(numeroNFSE) Then
+                ' Only 3502804 sends with the NFS-e number stored for the note; other codes have
+                ' none yet.
+                If conexaoDoc.Documento.CodigoMunicipio = 3502804 AndAlso String.IsNullOrWhiteSpace(numeroNFSE) Then
                     MsgBox("Não foi possível obter o Número da NFSe.", MsgBoxStyle.Critical, My.Application.Info.Title)
                     Exit Function
                 End If
@@ -789,7 +785,7 @@ padraoCampinas:                     cls_Certificado.Grava_Local_PDF_NFSE(caminho
         End If
     End Sub
 
-    Private Sub btn_NFE_Click(sender As Object, e As System.EventArgs) Handles btn_NFE.Click
+    Private Async Sub btn_NFE_Click(sender As Object, e As System.EventArgs) Handles btn_NFE.Click
         Try
 
             ' Discontinued APIs are refused before any other check runs.
@@ -807,7 +803,7 @@ padraoCampinas:                     cls_Certificado.Grava_Local_PDF_NFSE(caminho
                 Exit Sub
             End If
 
-            Dim retornoBool = Documento_NFSE(False)
+            Dim retornoBool = Await Documento_NFSE(False)
 
             ' A Nothing dadosIntegracao makes the comparison Nothing, which If treats as False.
             ' Automatic sending requires a status starting with "100".
@@ -816,7 +812,7 @@ padraoCampinas:                     cls_Certificado.Grava_Local_PDF_NFSE(caminho
             End If
 
         Catch ex As Exception
-            Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodInfo.GetCurrentMethod.Name, Me.Name)
+            Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & NameOf(btn_NFE_Click), Me.Name)
         End Try
     End Sub
     ''' <summary>
@@ -831,7 +827,7 @@ padraoCampinas:                     cls_Certificado.Grava_Local_PDF_NFSE(caminho
             Dim _tbLocalizar As New ADODB.Recordset
             With _tbLocalizar
                 .ActiveConnection = ConexaoBd.CnBanco : .CursorLocation = 3
-                Dim sql As String = "SELECT CD_TIPO_PAGAMENTO FROM DBO.TBL_FINANCEIRO_FORMAS_PAGAMENTO WHERE CD_FORMA_PAGAMENTO = " & CLng(Val(txt_FrPagto.Text))
+                Dim sql As String = "SELECT CD_TIPO_PAGAMENTO FROM DBO.TBL_FINANCEIRO_FORMAS_PAGAMENTO WHERE CD_FORMA_PAGAMENTO = " & Cd_Forma_Pagamento
                 Call Procedures.Abrir_RecordSet(MethodInfo.GetCurrentMethod.Name, Me.Name, 0, _tbLocalizar, sql)
                 sql = String.Empty
                 If _tbLocalizar.Fields("CD_TIPO_PAGAMENTO").Value = 0 Then Campo_Retorno = True Else Campo_Retorno = False
