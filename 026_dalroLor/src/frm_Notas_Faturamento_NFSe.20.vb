@@ -93,14 +93,19 @@ Partial Public Class frm_Notas_Faturamento_NFSe
             Application.DoEvents()
 
             'Gera a Contabilização
-            Do While Not cn1.EOF
+            Try
+                Do While Not cn1.EOF
 
-                ' Execução de Stored Procedure de Contabilização, aba 6 é a aba do contas a receber (Contabilização Expecífica de Baixas)
-                CnBanco.Execute("SP_CONTABIL_CONTABILIZAR " & cn1.Fields("CD_NOTA_FATURAMENTO").Value & ", 6, " & cn1.Fields("CD_FILIAL").Value & ", " & cn1.Fields("NR_PARCELA").Value & ", " & cn1.Fields("CD_ITEM").Value)
+                    ' Execução de Stored Procedure de Contabilização, aba 6 é a aba do contas a receber (Contabilização Expecífica de Baixas)
+                    CnBanco.Execute("SP_CONTABIL_CONTABILIZAR " & cn1.Fields("CD_NOTA_FATURAMENTO").Value & ", 6, " & cn1.Fields("CD_FILIAL").Value & ", " & cn1.Fields("NR_PARCELA").Value & ", " & cn1.Fields("CD_ITEM").Value)
 
-                cn1.MoveNext()
+                    cn1.MoveNext()
 
-            Loop
+                Loop
+            Catch
+                cn1.Close()
+                Throw
+            End Try
 
             frm_Principal.st_Status.Text = "Pronto.."
 
