@@ -33,6 +33,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
                         Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, RR, Condicao)
                         Condicao = String.Empty
 
+                        Try
                         If .RecordCount = 0 Then
                             Provider_Erro(frm_Principal.ErrorProvider, txt_SerieNF, "Nenhum Registro com este Código", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                             e.Cancel = True
@@ -60,7 +61,9 @@ Partial Public Class frm_Notas_Faturamento_NFSe
                                 Call Verifica_Personalizacao_NFE()
                             End If
                         End If
-                        .Close()
+                        Finally
+                            If .State = ObjectStateEnum.adStateOpen Then .Close()
+                        End Try
                     End With
 
                     RR = Nothing
@@ -219,7 +222,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
                         X_Serie_NFS = False
                     End If
 
-                    If X_Permite_Detalhar_Servicos = False Then
+                    If .RecordCount > 0 AndAlso X_Permite_Detalhar_Servicos = False Then
                         MsgBox("ATENÇÃO!" & vbCrLf &
                                "ESTA SÉRIE ESTÁ CONFIGURADA PARA NÃO PERMITIR DETALHAMENTO DE SERVIÇOS.",
                                vbInformation, My.Application.Info.Title)
