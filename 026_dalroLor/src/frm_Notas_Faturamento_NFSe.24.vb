@@ -40,7 +40,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
 
     Private Sub txt_TabelaContabil_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txt_TabelaContabil.KeyDown
         Try
-            If e.KeyCode = Cd_Campo_Pesq Then Call btn_TabelaContabil_Click(sender, e)
+            If e.KeyCode = Cd_Campo_Pesq Then Call btn_TabelaContabil_Click(sender, e) : Exit Sub
             If e.KeyCode = Keys.Enter Then
                 e.SuppressKeyPress = True
                 ' On Enter, a record with no code yet is saved first. If the save still leaves no
@@ -146,7 +146,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
 
     Private Sub txt_IntermediarioServico_Validating(sender As System.Object, e As System.ComponentModel.CancelEventArgs) Handles txt_IntermediarioServico.Validating
         Try
-            If ed_Filial.Text = txt_DescCampo Then Exit Sub
+            If txt_IntermediarioServico.Text = txt_DescCampo Then Exit Sub
             If IsNumeric(txt_IntermediarioServico.Text) Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Intermediario do Serviço."
                 System.Windows.Forms.Application.DoEvents()
@@ -219,7 +219,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
                     ' Hyphens, commas and slashes are also stripped from the user name.
                     usuario.Nome = informacoesNota.nome.Replace("-", "").Replace(",", "").Replace("/", "")
 
-                    mensagensExibir = integracaoEdoc.PrepararArquivosEnvio(dadosIntegracao, entidadeEdoc, CInt(txt_Codigo.Text), Codigo_Filial, txt_Cliente.Text, usuario, txt_DtEmissao.Text, ObterDatasVencimento(txt_Codigo.Text), ed_Documento.Text, informacoesNota.valorNota)
+                    mensagensExibir.Append(integracaoEdoc.PrepararArquivosEnvio(dadosIntegracao, entidadeEdoc, CInt(txt_Codigo.Text), Codigo_Filial, txt_Cliente.Text, usuario, txt_DtEmissao.Text, ObterDatasVencimento(txt_Codigo.Text), ed_Documento.Text, informacoesNota.valorNota))
                 Next
 
                 ' The note is flagged as integrated only when the returned messages do not mention
@@ -366,6 +366,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
                             DirectoryPath = .Fields("IM_JSON_ENVIO_NFSE").Value.ToString()
                         End If
                     End If
+                    If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
                 End With
 
 
