@@ -87,9 +87,10 @@ Partial Public Class frm_Notas_Faturamento_NFSe
                 ' as False in the test below, so no electronic cancellation is attempted.
                 integracao = If(codigoIbge.HasValue AndAlso integracao, True, If(_configuracaoNfse?.UtilizaApi = 5, True, integracao))
 
-                ' Electronic cancellation is only tried when the RPS label holds the successful
-                ' batch message; otherwise the method goes straight to the local cancellation.
-                If (integracao) AndAlso (lbl_RPS.ToString.IndexOf("LOTE NFS-e PROCESSADO COM SUCESSO") >= 0) Then
+                ' Electronic cancellation is only tried for a status 2 document whose RPS label holds
+                ' the successful batch message; otherwise the method goes straight to the local
+                ' cancellation.
+                If (integracao) AndAlso (lbl_RPS.ToString.IndexOf("LOTE NFS-e PROCESSADO COM SUCESSO") >= 0) AndAlso Documento_Status() = 2 Then
 
                     'verifica se já foi cancelada a NFS-e
                     frm_Principal.st_Status.Text = "Aguarde... Verificando Situação da NFS-e."
@@ -827,7 +828,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
             Catch
             End Try
 
-            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & NameOf(Documento_Cancela), Name, Nothing)
 
             ' Localizar runs after a failure as well as after success.
             Localizar()
