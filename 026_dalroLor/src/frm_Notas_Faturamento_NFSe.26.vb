@@ -1274,6 +1274,7 @@ Transmitir:
                                         If Trim(id) = "" Then
                                             MsgBox("Arquivo de Schema XSD para Consulta NFS-e não Configurado.", MsgBoxStyle.Exclamation,
                                                    My.Application.Info.Title)
+                                            Loading_Fim(False)
                                             Exit Function
                                         End If
                                         ' This municipality code does not need the consult
@@ -1282,6 +1283,7 @@ Transmitir:
                                             If Not File.Exists("" & My.Application.Info.DirectoryPath & "\NFSe\Schemas\" & id2 & "\" & id & ".xsd") Then
                                                 MsgBox("Arquivo de Schema XSD para Consulta NFS-e não Existe.", MsgBoxStyle.Exclamation,
                                                        My.Application.Info.Title)
+                                                Loading_Fim(False)
                                                 Exit Function
                                             End If
                                         End If
@@ -1293,6 +1295,8 @@ Transmitir:
                                     ' With no protocol after sending, the call ends without
                                     ' updating finance.
                                     If IsDBNull(TbNotaFaturamento.Fields.Item("NR_PROTOCOLO_NFSE").Value) Then
+
+                                        Loading_Fim(False)
 
                                         Exit Function
 
@@ -1752,13 +1756,13 @@ Atualizar_Financeiro:
 
                 Call Loading_Fim(False)
 
-                ' Exit Function returns False here, in negative mode as well, and the status
-                ' check below never runs.
+                ' In normal mode Exit Function returns False here; negative mode goes on to
+                ' the status check below.
                 If lbl_RPS.ToString.IndexOf("LOTE NFS-e PROCESSADO COM SUCESSO") >= 0 Then
 
                     Relatorio_RPS()
 
-                    Exit Function
+                    If Not geraNfseNegativo Then Exit Function
 
                 End If
 
