@@ -28,10 +28,10 @@ Partial Public Class frm_Notas_Faturamento_NFSe
 #End Region
 
     ''' <summary>
-    ''' Runs after the form has closed. Only the Yes branch awaits anything, so the handler returns
+    ''' Runs while the form is closing. Only the Yes branch awaits anything, so the handler returns
     ''' only once the save chain ends.
     ''' </summary>
-    Private Async Sub frm_Notas_Faturamento_NFSe_Closed(sender As Object, e As EventArgs) Handles Me.Closed
+    Private Async Sub frm_Notas_Faturamento_NFSe_Closed(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
 
 #Disable Warning BC42105 ' Function doesn't return a value on all code paths
 #Disable Warning BC42105 ' Function doesn't return a value on all code paths
@@ -42,6 +42,8 @@ Partial Public Class frm_Notas_Faturamento_NFSe
 
 
 #Disable Warning BC42105 ' Function doesn't return a value on all code paths
+        ' A close already cancelled (the unsaved-record prompt) keeps the form without asking again.
+        If e.Cancel Then Exit Sub
         ' Button1 is the default, so pressing Enter chooses Yes and saves.
         Select Case MessageBox.Show("Deseja salvar as alterações ?",
                                     "Exclusão",
@@ -56,6 +58,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
                 Call Me.Dispose()
             Case DialogResult.Cancel
                 ' Cancel skips both saving and disposal, keeping the edits on screen.
+                e.Cancel = True
                 Call Me.Show()
         End Select
 
