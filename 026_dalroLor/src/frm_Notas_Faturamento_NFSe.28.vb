@@ -93,6 +93,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
                         Dim ServicoNfse As New Mivorio.Empresarial.Negocios.Faturamento.NfseIntegracaoServico(RepositorioBaseEmpresarial.ObterInstancia, Variaveis.Codigo_Empresa, Variaveis.Codigo_Filial, Funcoes.ObterCertificado)
 
                         ServicoNfse.ConsultarLote(lbl_Cod.Text)
+                        Variaveis.Codigo_Pesquisado = lbl_Cod.Text
                     Case (2)
                         Dim ServicoNotaFiscal = New Mivorio.Empresarial.Negocios.Integracoes.NotaFacil.NotaFiscalEmissaoServico(RepositorioBaseEmpresarial.ObterInstancia, Variaveis.Codigo_Empresa, Variaveis.Codigo_Filial, _configuracaoNfse)
                         ServicoNotaFiscal.ConsultarNotaFiscal(lbl_Cod.Text)
