@@ -18,8 +18,10 @@ Partial Public Class frm_Notas_Faturamento_NFSe
     End Sub
 
     Private Sub txt_FinalidadeNFSe_Validating(sender As Object, e As CancelEventArgs) Handles txt_FinalidadeNFSe.Validating
-        ' Clear the stored purpose type first, so the combo does not keep a type chosen under the
-        ' previous purpose code.
+        ' Only a changed purpose code clears the stored purpose type and reloads the combo, so
+        ' tabbing through the box keeps the type the user chose in the combo.
+        If Not txt_FinalidadeNFSe.Modified Then Exit Sub
+        txt_FinalidadeNFSe.Modified = False
         _codigoTipoFinalidadeNFSe = 0
         CarregarTipoFinalidadeNFSe()
     End Sub
