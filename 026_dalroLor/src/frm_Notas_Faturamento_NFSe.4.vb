@@ -72,11 +72,13 @@ Partial Public Class frm_Notas_Faturamento_NFSe
         ' passes False, so every entity is offered.
         Parametros.sqlPesquisa = $"SELECT CD_ENTIDADE, DS_ENTIDADE FROM TBL_ENTIDADES {If(filtroFilial, $"WHERE CD_FILIAL = {Codigo_Filial}", "")}"
 
-        Dim frmPesquisaGrid As New frmPesquisaPadraoPraticagem(Parametros, 0)
+        Using frmPesquisaGrid As New frmPesquisaPadraoPraticagem(Parametros, 0)
 
-        ' ShowDialog blocks until the search closes. The caller reads the chosen code only after
-        ' it returns.
-        frmPesquisaGrid.ShowDialog()
+            ' ShowDialog blocks until the search closes. The caller reads the chosen code only after
+            ' it returns.
+            frmPesquisaGrid.ShowDialog()
+
+        End Using
 
     End Sub
 
