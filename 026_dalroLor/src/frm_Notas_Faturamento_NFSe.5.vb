@@ -149,7 +149,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
                     .Cod_Lancamento = lbl_Cod.Text
                 }
 
-                ' The FLY-NOTA and NOTACONTROL branches treat an empty value here as "no print
+                ' The BOA-NOTA, FLY-NOTA and NOTACONTROL branches treat an empty value here as "no print
                 ' link" and fall back to the layout. It stays empty in preview mode and is cleared
                 ' again when the lookup fails.
                 Dim Ds_Senha_NFS As String = ""
@@ -246,6 +246,13 @@ Partial Public Class frm_Notas_Faturamento_NFSe
                                     System.Diagnostics.Process.Start("https://e-gov.betha.com.br/e-nota-test/rel_nfse.faces?iNotas=" + Nr_Documento_RPS + "&numeroVerificacao=" + Ds_Codigo_RPS + "&local=V")
                                 End If
                             End If
+                        End If
+                    Case "BOA-NOTA"
+                        'Aqui é Chamado Para Impressão do Layout
+                        If Trim(Ds_Senha_NFS) = "" Then
+                            Call Centra_Relatorio("rel_RPS_BOANOTA.lay", "RPS.", "Relatório de RPS", Nothing, "", 0)
+                        Else
+                            Bloco_NFSe_Relatorio.Get_Link_NFSe(Ds_Nome_Certificado, Ds_Software_NFSE, Ds_Senha_NFS, 0)
                         End If
                     Case "CENTI"
                         'Aqui é Chamado Para Impressão do Layout
