@@ -164,6 +164,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
 
                 ' The default button is No, so pressing Enter does not delete.
                 If MsgBox("Confirma Exclusão do Lançamento de Venda Número : " & Me.lbl_Cod.Text & "?", vbQuestion + vbYesNo + vbDefaultButton2, My.Application.Info.Title) = vbNo Then
+                    frm_Principal.st_Status.Text = "Pronto."
                     Exit Sub
                 End If
 
@@ -174,6 +175,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
 
                 If Me.ed_Status.Text = 2 Or Me.ed_Status.Text = 99 Then
                     MsgBox("ATENÇÃO! STATUS DO LANÇAMENTO NÃO PERMITE EXCLUSÃO!", vbExclamation, My.Application.Info.Title)
+                    frm_Principal.st_Status.Text = "Pronto."
                     Exit Sub
                 End If
 
