@@ -358,6 +358,8 @@ Partial Public Class frm_Notas_Faturamento_NFSe
                 Else
                     MsgBox("Nenhuma Série de Nota Fiscal esta Vinculada para a Filial Atual.", CType(MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, MsgBoxStyle), My.Application.Info.Title)
                     Me.Close()
+                    Loading_Principal(False)
+                    Exit Sub
                 End If
 
             End If
