@@ -52,6 +52,8 @@ Partial Public Class frm_Notas_Faturamento_NFSe
     ''' </summary>
     Private Sub Get_Dados_Padrao_Cliente()
 
+        Dim TbCliente As ADODB.Recordset = Nothing
+        Dim TbEntidade As ADODB.Recordset = Nothing
         Try
 
             ' A non-numeric customer code exits before any query. The code is concatenated into
@@ -61,7 +63,6 @@ Partial Public Class frm_Notas_Faturamento_NFSe
             Application.DoEvents()
 
             'Cliente
-            Dim TbCliente As ADODB.Recordset
             TbCliente = New ADODB.Recordset
 
             'Select do Cliente
@@ -146,7 +147,6 @@ Partial Public Class frm_Notas_Faturamento_NFSe
                     Application.DoEvents()
                     '
                     'VENDEDOR_INDICADOR
-                    Dim TbEntidade As ADODB.Recordset
                     TbEntidade = New ADODB.Recordset
 
                     With TbEntidade
@@ -158,7 +158,11 @@ Partial Public Class frm_Notas_Faturamento_NFSe
                     '
                     Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, 0, TbEntidade, Select1)
                     Select1 = String.Empty
-                    lbl_Vendedor_Indicador_Venda.Text = TbEntidade("DS_ENTIDADE").Value
+                    If TbEntidade.RecordCount > 0 AndAlso Not IsDBNull(TbEntidade("DS_ENTIDADE").Value) Then
+                        lbl_Vendedor_Indicador_Venda.Text = TbEntidade("DS_ENTIDADE").Value
+                    Else
+                        lbl_Vendedor_Indicador_Venda.Text = ""
+                    End If
                     'VENDEDOR_INDICADOR
                     '
                     TbEntidade.Close()
@@ -226,6 +230,9 @@ Partial Public Class frm_Notas_Faturamento_NFSe
             CarregarDefaultsEntidadeInformacoesExterior()
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            If TbEntidade IsNot Nothing AndAlso TbEntidade.State = 1 Then TbEntidade.Close()
+            If TbCliente IsNot Nothing AndAlso TbCliente.State = 1 Then TbCliente.Close()
         End Try
 
     End Sub
