@@ -107,9 +107,9 @@ Partial Public Class frm_Notas_Faturamento_Parcelas
             Else
                 Select Case Comando
                     Case Enumerados.Tipo_Botao.NOVO
-                        ' In NOVO, Salvar and Excluir follow the Consultar flag, while Novo and
+                        ' In NOVO, Salvar and Excluir follow the Incluir flag, while Novo and
                         ' Editar are always disabled.
-                        If TbPermissoes("Consultar").Value = True Then
+                        If TbPermissoes("Incluir").Value = True Then
                             Call Habilita_Campo(Enumerados.MyEnum.HABILITA, Me)
                             btn_Salvar.Enabled = True
                             btn_Excluir.Enabled = True
