@@ -415,7 +415,7 @@ Partial Public Class frm_Notas_Faturamento_Parcelas
         ' character it returns replaces the one typed.
         e.KeyChar = Convert.ToChar(NumerosD(Convert.ToInt32(e.KeyChar), Me.ActiveControl.Text))
     End Sub
-    Private Sub txt_VlParcela_LostFocus(sender As Object, e As System.EventArgs) Handles txt_VlParcela.LocationChanged
+    Private Sub txt_VlParcela_LostFocus(sender As Object, e As System.EventArgs) Handles txt_VlParcela.LostFocus
         Call SemFocus(Me, txt_VlParcela, 1)
     End Sub
 
