@@ -176,7 +176,7 @@ Partial Public Class frm_Notas_Faturamento_Parcelas
                         ' a comma. Example: 100 over 3 installments gives 33.333, cut to 33.33;
                         ' the remainder 100 - 99.99 = 0.01 becomes 1 cent in
                         ' Vl_Percent_Parcela_Resto.
-                        Vl_Percent_Parcela = Strings.Left(Vl_Percent_Parcela, InStr(1, Format(Vl_Percent_Parcela, "0.00"), ",") + 2)
+                        Vl_Percent_Parcela = Strings.Left(Format(Vl_Percent_Parcela, "0.000"), InStr(1, Format(Vl_Percent_Parcela, "0.000"), ",") + 2)
                         Vl_Percent_Parcela_Resto = Format(Vl_Total - (Vl_Percent_Parcela * Rs_SQL_01.RecordCount), "0.000")
                         Vl_Percent_Parcela_Resto = Int(Vl_Percent_Parcela_Resto * 100)
                     End If
@@ -196,6 +196,7 @@ Partial Public Class frm_Notas_Faturamento_Parcelas
                             Pc_Juros_Mora = Format(CDbl(Pc_Juros_Mora), "0.00")
                             Vl_Percent_Parcela = Vl_Total * (Format(CDbl(Pc_Juros_Mora), "0.00") / 100)
                             Vl_Percent_Parcela = Format(Vl_Percent_Parcela, "0.00")
+                            Vl_Percent_Parcela_Resto = 0
                         End If
                     End If
 
