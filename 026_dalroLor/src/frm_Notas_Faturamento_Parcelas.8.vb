@@ -50,7 +50,7 @@ Partial Public Class frm_Notas_Faturamento_Parcelas
             st_Status.Text = Mensagens(1561202)
             Application.DoEvents()
 
-            xP_Somada = "" : xTx_Acr_Adesao = "" : xTx_Retencoes = "" : xL_016 = False : xL_017 = False
+            xP_Somada = "" : xTx_Acr_Adesao = "" : xTx_Retencoes = CStr(False) : xL_016 = False : xL_017 = False
 
             frm_Principal.st_Status.Text = Mensagens(1391528)
             Application.DoEvents()
@@ -206,9 +206,9 @@ Partial Public Class frm_Notas_Faturamento_Parcelas
                             If xInt = 1 Then
                                 If xVl_Total > 0 Then
                                     xVl_Total = xVl_Total - xVl_Principal
-                                    xVl_Principal = Format((xVl_Total / xIntervalos.Length), Mensagens(581196))
+                                    xVl_Principal = Format((xVl_Total / (xIntervalos.Length - 1)), Mensagens(581196))
                                     xVl_Principal = Strings.Left(xVl_Principal, InStr(1, Format(xVl_Principal, Mensagens(34540)), Mensagens(37231)) + 2)
-                                    xVl_Ajuste = Format((xVl_Total - (xVl_Principal * xIntervalos.Length)), Mensagens(581196))
+                                    xVl_Ajuste = Format((xVl_Total - (xVl_Principal * (xIntervalos.Length - 1))), Mensagens(581196))
                                     xVl_Ajuste = Int(xVl_Ajuste * 100)
                                 End If
                             End If
@@ -233,8 +233,8 @@ Partial Public Class frm_Notas_Faturamento_Parcelas
 
                         If xTx_Retencoes Then
                             If xInt = 1 Then
-                                If xVl_Total >= (xVl_Principal * xIntervalos.Length) Then
-                                    xPerc_Ult_Parc_Principal = Format((xVl_Total - (xVl_Principal * xIntervalos.Length)), Mensagens(581196))
+                                If xVl_Total >= (xVl_Principal * (xIntervalos.Length - 1)) Then
+                                    xPerc_Ult_Parc_Principal = Format((xVl_Total - (xVl_Principal * (xIntervalos.Length - 1))), Mensagens(581196))
                                 End If
                             End If
                         End If
