@@ -34,7 +34,7 @@ Partial Public Class frm_Notas_Faturamento_Parcelas
             Call Relatorio_Duplicata()
 
         Catch ex As Exception
-
+            Call Trata_Erros(ex.Message + Space(1) + System.Reflection.MethodInfo.GetCurrentMethod.Name, Name)
         End Try
     End Sub
 
@@ -107,14 +107,14 @@ Partial Public Class frm_Notas_Faturamento_Parcelas
     End Sub
 
     Private Sub dtp_Vencimento_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtp_Vencimento.ValueChanged
-        txt_DtVencimento.Text = Format(dtp_Vencimento.Value, "DD/MM/YYYY")
+        txt_DtVencimento.Text = Format(dtp_Vencimento.Value, "dd/MM/yyyy")
     End Sub
 
     Private Sub txt_Intervalos_Pagamento_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Intervalos_Pagamento.GotFocus
         Call ComFocus(Me, txt_Intervalos_Pagamento, "", 0)
     End Sub
 
-    Private Sub txt_Intervalos_Pagamento_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Intervalos_Pagamento.LocationChanged
+    Private Sub txt_Intervalos_Pagamento_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Intervalos_Pagamento.LostFocus
         Call SemFocus(Me, txt_Intervalos_Pagamento, 1)
     End Sub
 
