@@ -37,7 +37,11 @@ Partial Public Class frm_Notas_Faturamento_Servicos
             Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, cryRs, strSQL)
 
             strSQL = String.Empty
-            Busca_UF_Filial = cryRs1.Fields!DS_UF.Value
+            Try
+                Busca_UF_Filial = cryRs1.Fields!DS_UF.Value
+            Finally
+                cryRs1.Close()
+            End Try
 
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
@@ -62,10 +66,10 @@ Partial Public Class frm_Notas_Faturamento_Servicos
             ' the later levels.
             Dim cmeCodigo = ObterCodigoNatureza(CInt(ed_Cliente.Text), Codigo_Filial, Codigo_Empresa, CInt(materialCodigo))
 
-            ' This early return skips txt_CME_Validating and the "Pronto." status set at the end.
+            ' A code found here goes straight to txt_CME_Validating and the "Pronto." status at the end.
             If cmeCodigo IsNot Nothing Then
                 txt_CME.Text = cmeCodigo
-                Exit Sub
+                GoTo Atribui_CME_Campos_Tela
             End If
 
             Dim strSQL As String = ""
@@ -138,6 +142,7 @@ Partial Public Class frm_Notas_Faturamento_Servicos
             '------------------------------------------------------------------------------------------------
 
             Dim Rs_Nat_Comp_Bs As ADODB.Recordset
+            Rc_Nat_Comp.Close()
             Rc_Nat_Comp = Nothing
 
             Rs_Nat_Comp_Bs = New ADODB.Recordset
@@ -183,6 +188,7 @@ Partial Public Class frm_Notas_Faturamento_Servicos
             'Busca CME Subgrupo
             '---------------------------------------------------------------------------------------------------------------------------------------------------
             Dim Rs_Nat_Comp_SubG As ADODB.Recordset
+            Rc_Nat_Comp_Bs.Close()
             Rc_Nat_Comp_Bs = Nothing
 
             Rs_Nat_Comp_SubG = New ADODB.Recordset
@@ -225,6 +231,7 @@ Partial Public Class frm_Notas_Faturamento_Servicos
                     End If
                 End If
             End If
+            Rc_Nat_Comp_SubG.Close()
             Rc_Nat_Comp_SubG = Nothing
             '------------------------------------------------------------------------------------------------------------------------------------------------------------------------------------------------
 Atribui_CME_Campos_Tela:
@@ -279,14 +286,14 @@ Atribui_CME_Campos_Tela:
             cryRs1.CursorLocation = CursorLocationEnum.adUseClient
 
             ' For branch 5 the filter accepts NULL, '5', and lists such as '3;5' or '5;8'.
-            ' Matching is by substring, so '3;51' is accepted too.
+            ' Matching is by whole list entries, so '3;51' is not accepted.
             strSQL = "SELECT DBO.TBL_ENTIDADES.CD_ENTIDADE, DBO.TBL_ENTIDADES.CD_VENDEDOR, TBL_ENTIDADES_1.DS_ENTIDADE " &
                 "FROM DBO.TBL_ENTIDADES INNER JOIN DBO.TBL_ENTIDADES AS TBL_ENTIDADES_1 " &
                 "ON DBO.TBL_ENTIDADES.CD_VENDEDOR = TBL_ENTIDADES_1.CD_ENTIDADE " &
                 "WHERE (DBO.TBL_ENTIDADES.CD_ENTIDADE = " & Val(Me.Dados_Cabecalho.Cod_Entidade.Text) & ") AND " &
                 "(TBL_ENTIDADES_1.DS_FILIAIS_ACESSO IS NULL OR TBL_ENTIDADES_1.DS_FILIAIS_ACESSO = '" & Codigo_Filial & "' " &
-                "OR TBL_ENTIDADES_1.DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "%' OR TBL_ENTIDADES_1.DS_FILIAIS_ACESSO " &
-                "LIKE '%" & Codigo_Filial & ";%')"
+                "OR ';' + TBL_ENTIDADES_1.DS_FILIAIS_ACESSO + ';' " &
+                "LIKE '%;" & Codigo_Filial & ";%')"
             Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, cryRs, strSQL)
             strSQL = String.Empty
 
