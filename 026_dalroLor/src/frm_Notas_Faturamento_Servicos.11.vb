@@ -1,3 +1,4 @@
+Imports System.Text.RegularExpressions
 Imports ADODB
 Imports Mivorio.Empresarial.BD
 Imports Mivorio.Empresarial.Negocios
@@ -202,9 +203,9 @@ Partial Public Class frm_Notas_Faturamento_Servicos
                 Dim Soma_Produtos = Funcoes.Sum_Campo_Tabela("VL_TOTAL", "TBL_NOTAS_FATURAMENTO_ITENS", "CD_LANCAMENTO = " & Funcoes.ToLong(ed_Lancamento.Text, False))
                 Ds_Regra = Replace(Ds_Regra, "VL_PRODUTOS", "'" & Soma_Produtos & "'")
             End If
-            If Ds_Regra.Contains("DIA") Then Ds_Regra = Replace(Ds_Regra, "DIA", Data_Hora_Servidor.Day)
-            If Ds_Regra.Contains("MES") Then Ds_Regra = Replace(Ds_Regra, "MES", Data_Hora_Servidor.Month)
-            If Ds_Regra.Contains("ANO") Then Ds_Regra = Replace(Ds_Regra, "ANO", Data_Hora_Servidor.Year)
+            If Ds_Regra.Contains("DIA") Then Ds_Regra = Regex.Replace(Ds_Regra, "\bDIA\b", CStr(Data_Hora_Servidor.Day))
+            If Ds_Regra.Contains("MES") Then Ds_Regra = Regex.Replace(Ds_Regra, "\bMES\b", CStr(Data_Hora_Servidor.Month))
+            If Ds_Regra.Contains("ANO") Then Ds_Regra = Regex.Replace(Ds_Regra, "\bANO\b", CStr(Data_Hora_Servidor.Year))
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
