@@ -117,6 +117,7 @@ Sair:
 
     Private Sub txt_Servico_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
         Dim Sql As String
+        Dim Tb_Servico As ADODB.Recordset = Nothing
 
         Dim DadosResultadoCondicaoEspecial
         Dim _codigoTipoFrPagto As String
@@ -143,7 +144,7 @@ Sair:
                 txt_VlUnitario.Text = "0,00"
                 Provider_Erro(frm_Principal.ErrorProvider, txt_Servico, "Código do Produto é Obrigatório.", ErrorIconAlignment.MiddleLeft)
             Else
-                Dim Tb_Servico As New ADODB.Recordset
+                Tb_Servico = New ADODB.Recordset
 
                 With Tb_Servico
                     .ActiveConnection = ConexaoBd.CnBanco
@@ -284,7 +285,7 @@ Sair:
                             End If
                         End If
 
-                        _codigoTipoFrPagto = If(Variaveis.frm_Nome.Equals("frm_Notas_Faturamento_NFSe"), frm_Notas_Faturamento_NFSe.txt_FrPagto.Text, frm_Notas_Faturamento.txt_FrPagto.Text)
+                        _codigoTipoFrPagto = If(_NomeTelaChamou = "frm_Notas_Faturamento", frm_Notas_Faturamento.txt_FrPagto.Text, frm_Notas_Faturamento_NFSe.txt_FrPagto.Text)
                         If IsNumeric(_codigoTipoFrPagto) Then
                             DadosResultadoIndiceValor = _itemLancamentoServico.CalcularIndiceValor(CDbl(txt_VlUnitario.Text), ed_VlTotal.Text * (txt_PrDesconto.Text / 100), CDbl(txt_PrDesconto.Text), CInt(_codigoTipoFrPagto))
 
@@ -304,6 +305,10 @@ Sair:
 
         Catch ex As Exception
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            If Tb_Servico IsNot Nothing AndAlso Tb_Servico.State = ADODB.ObjectStateEnum.adStateOpen Then
+                Tb_Servico.Close()
+            End If
         End Try
     End Sub
 End Class
