@@ -78,10 +78,10 @@ Partial Public Class frm_Notas_Faturamento_Servicos
             neoDescontoEspecial = BuscarCondicaoEspecial(intCodCliente, intFrPagto, txt_Servico.Text.ToInt)
             If (Not neoDescontoEspecial Is Nothing) Then
                 txt_PrDesconto.Text = neoDescontoEspecial.PR_DESCONTO
-                txt_VlDesconto.Text = (txt_VlUnitario.Text * txt_NrQuantidade.Text * CDbl(neoDescontoEspecial.PR_DESCONTO)) / 100
                 If neoDescontoEspecial.VL_VENDA > 0 Then
                     txt_VlUnitario.Text = neoDescontoEspecial.VL_VENDA
                 End If
+                txt_VlDesconto.Text = (txt_VlUnitario.Text * txt_NrQuantidade.Text * CDbl(neoDescontoEspecial.PR_DESCONTO)) / 100
                 _condicaoEspecialServicoAnterior = True
             ElseIf (_condicaoEspecialServicoAnterior) Then
                 _condicaoEspecialServicoAnterior = False
@@ -384,9 +384,10 @@ Partial Public Class frm_Notas_Faturamento_Servicos
 
         ConfigurarLabelToolTipSaldoFlex(txt_Vendedor.Text, lbkSaldoVendedor, toolTipParaLabel)
 
+        Dim rec_Recordset As ADODB.Recordset = Nothing
+
         Try
 
-            Dim rec_Recordset As ADODB.Recordset
             Dim str_Comando_SQL As String
 
             If txt_Vendedor.Text = "" Then
@@ -450,6 +451,7 @@ Partial Public Class frm_Notas_Faturamento_Servicos
             End If
 
         Catch ex As Exception
+            If rec_Recordset IsNot Nothing AndAlso rec_Recordset.State = 1 Then rec_Recordset.Close()
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod.Name, Name)
 
         End Try
