@@ -390,6 +390,8 @@ Partial Public Class frm_Notas_Faturamento_Servicos
                             MsgBox("Não é Possível Selecionar Centro do Tipo Sintético!", 48, My.Application.Info.Title)
                             lbl_Centro_Custo_Venda.Text = ""
                             txt_Centro_Custo_Venda.Text = ""
+                            .Close()
+                            rst = Nothing
                             Exit Sub
                         End If
                         lbl_Centro_Custo_Venda.Text = .Fields("DS_CENTRO_CUSTO").Value
