@@ -70,6 +70,8 @@ Partial Public Class frm_Notas_Faturamento_Servicos
                             lbl_Conta_Gerencial_Saida.Text = ""
                             txt_Conta_Gerencial_Saida.Text = ""
 
+                            .Close()
+
                             Exit Sub
 
                         Else
@@ -245,7 +247,11 @@ Partial Public Class frm_Notas_Faturamento_Servicos
 
         ' The percentage is derived back from the value. For example, 30 / 200 * 100 = 15, which
         ' keeps both fields in sync whichever one was edited.
-        txt_PrDesconto.Text = ((txt_VlDesconto.Text / ed_VlTotal.Text) * 100)
+        If CDbl(ed_VlTotal.Text) = 0 Then
+            txt_PrDesconto.Text = 0
+        Else
+            txt_PrDesconto.Text = ((txt_VlDesconto.Text / ed_VlTotal.Text) * 100)
+        End If
 
         Call Formata_Campos()
 
