@@ -232,9 +232,9 @@ Partial Public Class frm_Notas_Faturamento_Servicos
 
         Call Procedures.AtualizarDadosComboBox(cmb_TipoAjuste, UtilitarioEnumerador.ObterTodos(Of ENFSeTipoAjusteBaseCalculo)(), CInt(codigoTipoAjusteSelecionado), False, False, 0)
         ' The adjustment type can be edited only on a credit or debit note, and only while adding
-        ' or editing, which is when btn_Editar is off. For this reason the combo is loaded after
+        ' or editing, which is when btn_Salvar is on. For this reason the combo is loaded after
         ' the buttons have been set.
-        cmb_TipoAjuste.Enabled = isNotaComTipoAjuste AndAlso Not btn_Editar.Enabled
+        cmb_TipoAjuste.Enabled = isNotaComTipoAjuste AndAlso btn_Salvar.Enabled
     End Sub
 
     ''' <summary>
