@@ -329,6 +329,9 @@ Partial Public Class frm_Notas_Faturamento_Servicos
             ' txt_Vendedor.
             ConfigurarLabelToolTipSaldoFlex(Me.txt_Vendedor.Text, lbkSaldoVendedor, Me.toolTipParaLabel)
 
+            'Fecha a barra de progresso
+            Loading_Fim(False)
+
             frm_Principal.st_Status.Text = "Pronto."
 
             ' These are set after Controla_Botoes and the other calls above, so this user
