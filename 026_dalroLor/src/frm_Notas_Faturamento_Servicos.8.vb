@@ -115,9 +115,8 @@ Partial Public Class frm_Notas_Faturamento_Servicos
 
             End If
 
-            ' With no current row the null-conditional yields Nothing, CInt gives 0 and the whole
-            ' entry is totalled. With a row selected, only that item's totals are loaded.
-            Procedures.Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbNotaFaturamento_Total, RetornarBuscaNotaFaturamento(ed_Lancamento.Text, CInt(dgv_Detalhamento.CurrentRow?.Cells("CD_ITEM").Value)))
+            ' The item code 0 totals the whole entry, whatever grid row is selected.
+            Procedures.Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbNotaFaturamento_Total, RetornarBuscaNotaFaturamento(ed_Lancamento.Text, 0))
 
             TbTotais_Itens = Nothing
 
