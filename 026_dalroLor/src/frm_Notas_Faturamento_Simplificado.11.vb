@@ -264,6 +264,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                     End If
 
                     If X_Grava_Arquivo Then
+                        TbDadosAdicionais.Close()
                         Cursor.Current = Cursors.Default
                         Exit Sub
                     End If
@@ -274,6 +275,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                         MsgBox("Endereço FTP para Gravar Arquivos NF-e não está Configurado para a Filial Atual!" & vbCrLf & _
                                "Não é Possível Gravar/Disponibilizar o XML NF-e OnLine." & vbCrLf & _
                                "Verifique o Cadastro da Filial.", vbExclamation, My.Application.Info.Title)
+                        TbDadosAdicionais.Close()
                         Cursor.Current = Cursors.Default
                         Exit Sub
                     End If
@@ -281,6 +283,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                         MsgBox("Usuário FTP para Gravar Arquivos NF-e não está Configurado para a Filial Atual!" & vbCrLf & _
                                "Não é Possível Gravar/Disponibilizar o XML NF-e OnLine." & vbCrLf & _
                                "Verifique o Cadastro da Filial.", vbExclamation, My.Application.Info.Title)
+                        TbDadosAdicionais.Close()
                         Cursor.Current = Cursors.Default
                         Exit Sub
                     End If
@@ -288,6 +291,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                         MsgBox("Senha FTP para Gravar Arquivos NF-e não está Configurado para a Filial Atual!" & vbCrLf & _
                                "Não é Possível Gravar/Disponibilizar o XML NF-e OnLine." & vbCrLf & _
                                "Verifique o Cadastro da Filial.", vbExclamation, My.Application.Info.Title)
+                        TbDadosAdicionais.Close()
                         Cursor.Current = Cursors.Default
                         Exit Sub
                     End If
@@ -362,10 +366,9 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
 
                     Try
                         'Escreve o arquivo na stream a partir do servidor
-                        Dim fluxo = Rota_Destino_Arquivo.GetRequestStream()
-                        fluxo.Write(bytesArquivo, 0, bytesArquivo.Length)
-                        fluxo.Close()
-                        fluxo.Dispose()
+                        Using fluxo = Rota_Destino_Arquivo.GetRequestStream()
+                            fluxo.Write(bytesArquivo, 0, bytesArquivo.Length)
+                        End Using
 
                     Catch Ex As WebException
                         ' This matches on the exception's message text, so the folder-specific
@@ -380,6 +383,8 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                         End If
                         ' When the upload fails, X_GRAVOU_XML_FTP stays unset, so the next call
                         ' tries the upload again.
+                        TbDadosAdicionais.Close()
+                        Cursor.Current = Cursors.Default
                         Exit Sub
 
                     End Try
@@ -495,6 +500,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
             If TbCarteira.Fields("X_DUPLICATA").Value = False Then
                 MsgBox("Não é Permitida a Impressão de Duplicata para a Carteira" & Chr(13) & _
                        Trim(txt_Carteira.Text) & " - " & lbl_Carteira.Text, vbExclamation, My.Application.Info.Title)
+                TbCarteira.Close()
                 Exit Sub
             End If
 
