@@ -71,10 +71,13 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
 
 
                 X_Sql = String.Empty
-                ' The sums are grouped per CD_CONTA_CORRENTE_SAIDA, and only the current (first)
-                ' row's value is read. With no matching row the value stays 0.
+                ' The sums are grouped per CD_CONTA_CORRENTE_SAIDA, and the rows of all accounts
+                ' are added. With no matching row the value stays 0.
                 If .RecordCount > 0 Then
-                    x_Saidas = .Fields("VL_SAIDA").Value
+                    Do While .EOF = False
+                        x_Saidas = CDbl(x_Saidas) + CDbl(.Fields("VL_SAIDA").Value)
+                        .MoveNext()
+                    Loop
                 End If
                 ' RsEntSai is reopened for the entradas query, so it is closed first.
                 If .State = 1 Then .Close()
@@ -99,7 +102,11 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
 
                 X_Sql = String.Empty
                 If .RecordCount > 0 Then
-                    x_Entradas = .Fields("VL_ENTRADA").Value
+                    Do While .EOF = False
+                        x_Entradas = CDbl(x_Entradas) + CDbl(.Fields("VL_ENTRADA").Value)
+                        .MoveNext()
+                    Loop
+                    .MoveFirst()
                 End If
 
                 ' The amounts travel as strings. Example: entradas 1500 and saídas 250.75 give
@@ -172,6 +179,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
 
                                                 ' Installments are visited in the order the
                                                 ' recordset returns them. The query has no ORDER BY.
+                                                If Transacao_Iniciar(Me) = False Then Exit Sub
                                                 Do While Not .EOF
                                                     If CDbl(x_Restante) > 0 Then
                                                         frm_Principal.st_Status.Text = "Aguarde ... Gerando Baixa Título/Adiantamento."
@@ -184,9 +192,9 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                                                         If CDbl(x_Restante) > CDbl(.Fields("VL_PARCELA").Value) Then
                                                             x_Parcela = .Fields("VL_PARCELA").Value
                                                             ' The baixa, the accounting call and the advance row
-                                                            ' are separate Execute calls with no transaction. An
-                                                            ' exception after the first one leaves the earlier
-                                                            ' rows written, and the handler only reports it.
+                                                            ' are separate Execute calls inside one transaction.
+                                                            ' An exception in any of them undoes the rows written
+                                                            ' by the loop before the handler reports it.
                                                             cnBanco.Execute("INSERT INTO DBO.TBL_FINANCEIRO_TITULOS_ARECEBER_BAIXAS(" &
                                                                             "    CD_LANCAMENTO," &
                                                                             "             NR_PARCELA," &
@@ -287,6 +295,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                                                         Exit Do
                                                     End If
                                                 Loop
+                                                If Transacao_Finalizar(Me) = False Then Exit Sub
                                             Else
                                                 MsgBox("Saldo de Adiantamento não pode ser Utilizado!" & vbCrLf & "Entidade não Possui Nenhuma Conta Contábil Vinculada.", vbExclamation + vbOKOnly, My.Application.Info.Title)
                                             End If
@@ -307,8 +316,9 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
             End With
 
         Catch Ex As Exception
-            ' Errors are reported here and not rethrown, so the caller cannot tell whether any
-            ' rows were written.
+            Call Transacao_Cancelar(Me)
+            ' Errors are reported here and not rethrown, so the caller cannot tell whether the
+            ' advance was applied.
             Trata_Erros(Ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
 
