@@ -18,7 +18,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
 
         Dim str_Sql As New StringBuilder()
         str_Sql.AppendLine("SELECT TOP 1 FORMAT(DT_EMISSAO, 'yyyyMMdd') FROM(")
-        str_Sql.AppendLine("SELECT TOP 1 DT_EMISSAO FROM TBL_NOTAS_FATURAMENTO")
+        str_Sql.AppendLine("SELECT DT_EMISSAO FROM (SELECT TOP 1 DT_EMISSAO FROM TBL_NOTAS_FATURAMENTO")
         str_Sql.AppendLine("INNER JOIN TBL_NOTAS_FATURAMENTO_ITENS")
         str_Sql.AppendLine("ON TBL_NOTAS_FATURAMENTO.CD_LANCAMENTO = TBL_NOTAS_FATURAMENTO_ITENS.CD_LANCAMENTO")
         str_Sql.AppendLine("INNER JOIN TBL_CME")
@@ -27,17 +27,17 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
         str_Sql.AppendLine(String.Format("AND TBL_NOTAS_FATURAMENTO.CD_STATUS = {0}", StatusNotaFaturamento.ImpressaoLiberada))
         str_Sql.AppendLine("AND TBL_CME.X_ESTOQUE = 1")
         str_Sql.AppendLine(String.Format("AND TBL_NOTAS_FATURAMENTO.CD_EMPRESA =  {0} AND TBL_NOTAS_FATURAMENTO.CD_FILIAL = {1}", Variaveis.Codigo_Empresa, Variaveis.Codigo_Filial))
-        str_Sql.AppendLine("ORDER BY 1 DESC")
+        str_Sql.AppendLine("ORDER BY 1 DESC) AS NOTAS")
         str_Sql.AppendLine("")
         str_Sql.AppendLine("UNION ALL")
         str_Sql.AppendLine("")
-        str_Sql.AppendLine("SELECT TOP 1 DT_CUPOM_FISCAL AS DT_EMISSAO FROM TBL_PDV")
+        str_Sql.AppendLine("SELECT DT_EMISSAO FROM (SELECT TOP 1 DT_CUPOM_FISCAL AS DT_EMISSAO FROM TBL_PDV")
         str_Sql.AppendLine("INNER JOIN TBL_PDV_ITENS")
         str_Sql.AppendLine("ON TBL_PDV.CD_PDV = TBL_PDV_ITENS.CD_PDV")
         str_Sql.AppendLine(String.Format("WHERE TBL_PDV_ITENS.CD_MATERIAL = {0}", codigoItem))
         str_Sql.AppendLine(String.Format("AND TBL_PDV.CD_STATUS = {0}", StatusPdv.ImpressaoLiberada))
         str_Sql.AppendLine(String.Format("AND CD_EMPRESA =  {0} AND CD_FILIAL = {1}", Variaveis.Codigo_Empresa, Variaveis.Codigo_Filial))
-        str_Sql.AppendLine("ORDER BY 1 DESC) AS TABELA")
+        str_Sql.AppendLine("ORDER BY 1 DESC) AS PDV) AS TABELA")
         str_Sql.AppendLine("ORDER BY 1 DESC")
 
         Dim repositorioConsulta As New Mivorio.Empresarial.Repositorio.RepositorioBase
@@ -197,6 +197,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
             End If
 
         Catch Ex As Exception
+            bln_Retorno = True
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
         Return bln_Retorno
@@ -227,15 +228,17 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                 str_SQL = String.Empty
 
                 If .RecordCount > 0 Then
-                    MsgBox("REGISTRO DUPLICADO." & Chr(13) & "Deseja Visualizar o Lançamento?", MsgBoxStyle.Information, My.Application.Info.Title)
-                    Application.DoEvents()
+                    If MsgBox("REGISTRO DUPLICADO." & Chr(13) & "Deseja Visualizar o Lançamento?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then
+                        Application.DoEvents()
 
-                    '-- Enviando o Código + Marca de Pesquisa
-                    Codigo_Pesquisado = CLng(.Fields("CD_LANCAMENTO").Value)
-                    Call Localizar()
+                        '-- Enviando o Código + Marca de Pesquisa
+                        Codigo_Pesquisado = CLng(.Fields("CD_LANCAMENTO").Value)
+                        Call Localizar()
+                    End If
                 Else
                     .Close()
                     rst_Verificar_Duplic = Nothing
+                    frm_Principal.st_Status.Text = "Pronto."
                     Exit Sub
                 End If
 
