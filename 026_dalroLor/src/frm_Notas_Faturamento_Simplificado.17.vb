@@ -24,6 +24,8 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
     ''' totals, payments, tax rules and service tax bases.
     ''' </summary>
     Private Sub Copiar_Registro()
+        Dim RsPrd As Recordset = Nothing
+        Dim RsConv As Recordset = Nothing
         Try
 
 
@@ -125,7 +127,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
 
             'Copia Itens(Produtos)
             Dim SQL As String
-            Dim RsPrd As New Recordset
+            RsPrd = New Recordset
             With RsPrd
                 .ActiveConnection = CnBanco
                 ' A client-side cursor is needed for RecordCount to return the real row count. A
@@ -368,7 +370,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
             frm_Principal.st_Status.Text = "Aguarde... Copiando Moedas - Conversao"
             Application.DoEvents()
 
-            Dim RsConv As New Recordset
+            RsConv = New Recordset
             RsConv.ActiveConnection = CnBanco
             RsConv.CursorLocation = CursorLocationEnum.adUseClient
 
@@ -463,6 +465,9 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
         Catch ex As Exception
             ' Every other failure is reported together with the method name.
             Trata_Erros(String.Concat(ex.Message, vbNewLine, "Natureza do Evento: ", System.Reflection.MethodBase.GetCurrentMethod().Name), Name, Nothing)
+        Finally
+            If RsPrd IsNot Nothing AndAlso RsPrd.State = 1 Then RsPrd.Close()
+            If RsConv IsNot Nothing AndAlso RsConv.State = 1 Then RsConv.Close()
         End Try
 
     End Sub
