@@ -182,7 +182,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                     ConexaoBd.CnBanco.Execute(instrucao)
 
                     Dim codigoCota As String = Funcoes.retornarValorConsulta(Of String)(
-                        "SELECT MAX(TBL_NOTAS_FATURAMENTO_COTA_VIAJANTE.CD_COTA) FROM TBL_NOTAS_FATURAMENTO_COTA_VIAJANTE ", "")
+                        String.Format("SELECT MAX(TBL_NOTAS_FATURAMENTO_COTA_VIAJANTE.CD_COTA) FROM TBL_NOTAS_FATURAMENTO_COTA_VIAJANTE WHERE CD_LANCAMENTO = {0} AND CD_USUARIO = {1}", Long.Parse(txt_Codigo.Text), Variaveis.Codigo_Usuario), "")
                     Dim vlSaldoCotaProduto As Decimal
 
                     For index As Integer = 0 To Me.dgv_Detalhamento.Rows.Count - 1
@@ -306,6 +306,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
 
     Private Function BuscarMoedasTroco(lancamento As String) As List(Of MoedaCotacao)
         Dim moedasVendas = RepositorioBaseEmpresarial.ObterInstancia().BuscarTodosPorQuery(Of Integer)(String.Format("SELECT CD_MOEDA FROM TBL_NOTAS_FATURAMENTO_CONVERSAO WHERE CD_LANCAMENTO = {0}", lancamento))
+        If moedasVendas Is Nothing OrElse moedasVendas.Count = 0 Then Return New List(Of MoedaCotacao)()
         Return RepositorioBaseEmpresarial.ObterInstancia().BuscarTodosPorQuery(Of MoedaCotacao)(String.Format("SELECT CD_MOEDA as codigoMoeda, DS_MOEDA as descricaoMoeda FROM TBL_FINANCEIRO_MOEDAS WHERE CD_MOEDA IN ({0})", String.Join(",", moedasVendas)))
     End Function
 
@@ -362,7 +363,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                 Dim destinatarios As String() = infClientes.email.Replace(",", ";").Split(";")
                 For Each email In destinatarios
                     Dim usuario As New DocumentosEdoc.UsuarioEdoc() With {.Email = Trim(email), .Nome = infClientes.nome.Replace("-", "")}
-                    retorno = integracaoEDoc.PrepararArquivosEnvio(dadosIntegracao, codigoClienteEDoc, txt_Codigo.Text, Variaveis.Codigo_Filial, txt_Cliente.Text, usuario)
+                    retorno.Append(integracaoEDoc.PrepararArquivosEnvio(dadosIntegracao, codigoClienteEDoc, txt_Codigo.Text, Variaveis.Codigo_Filial, txt_Cliente.Text, usuario))
                 Next
 
                 If Not retorno.ToString.Contains(txt_Codigo.Text) Then
