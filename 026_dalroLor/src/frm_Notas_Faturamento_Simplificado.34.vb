@@ -20,11 +20,10 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
             Dim codigoCliente As Integer = Integer.Parse(txt_Codigo.Text)
             Dim qtdLoteAberto As Integer = _loteServico.ObterIndicacaoCodigoLote(CodigoProduto, codigoCliente, Nothing, validaQuantidadeVendasAbertas)
             If GravacaoAutomaticaLote = False Then
-                txt_Lote.Text = qtdLoteAberto
+                ' A count of zero leaves the lot blank. The lot is then validated straight away so its
+                ' error icon matches.
+                txt_Lote.Text = If(qtdLoteAberto > 0, qtdLoteAberto, "")
             End If
-            ' A count of zero leaves the lot blank. The lot is then validated straight away so its
-            ' error icon matches.
-            txt_Lote.Text = If(qtdLoteAberto > 0, qtdLoteAberto, "")
             txt_Lote_Validating(sender, e)
         Else
             txt_Lote.Enabled = False
@@ -67,6 +66,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
             listaCodigosMateriais = ObterListaProdutos(SqlPesquisaProduto, filtroPesquisaProduto)
         End If
 
+        Dim encontradoItensVenda As Boolean = False
         For Each codigo In listaCodigosMateriais
             Dim produto As Produto
 
@@ -78,20 +78,21 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                         CarregarDadosLote(txt_Codigo.Text, codigo, txt_Lote.Text, lblLote.Text, LotesIndisponiveis, "TBL_NOTAS_FATURAMENTO_ITENS", True, False, Nothing)
                         If Not String.IsNullOrEmpty(txt_Lote.Text) Then
                             txt_Produto.Text = codigo
+                            encontradoItensVenda = True
                             Exit For
                         End If
                     End If
                 Next
             End If
 
-            ' With no lot yet, the candidate with the earliest last sale date is kept. Once a
-            ' non-empty lot is set, later candidates skip this block.
-            If String.IsNullOrEmpty(txt_Lote.Text) Then
+            ' With no match on the invoice items, the candidate with the earliest last sale date
+            ' is kept. Once an invoice item match is found, later candidates skip this block.
+            If Not encontradoItensVenda Then
                 Dim dtUltimaVenda As Date?
 
                 CarregarDadosLote(txt_Codigo.Text, codigo, txt_Lote.Text, lblLote.Text, LotesIndisponiveis, "TBL_NOTAS_FATURAMENTO_ITENS", True, True, dtUltimaVenda)
-                ' The first candidate always wins. A later one whose date is empty never replaces
-                ' it, because a comparison with Nothing is not True.
+                ' A later candidate replaces the one kept only with an earlier last sale. One whose
+                ' date is empty never does, because a comparison with Nothing is not True.
                 If dataPedido Is Nothing OrElse dataPedido > dtUltimaVenda Then
                     dataPedido = dtUltimaVenda
                     lote = txt_Lote.Text
@@ -276,7 +277,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
 
     Private Function ObterValorUnitarioSt(Optional cdProduto As Integer = 0) As Decimal
         Dim servicoValorSt As New ValorUnitarioSt
-        servicoValorSt.callObterValorUnitarioStNotaFaturamento(txt_Codigo.Text, txt_Produto.Text)
+        Return servicoValorSt.callObterValorUnitarioStNotaFaturamento(txt_Codigo.Text, txt_Produto.Text)
     End Function
     Private Sub txt_Produto_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Produto.Validating
         ValidarProduto(sender, e)
@@ -316,9 +317,9 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
     ''' changes nothing.
     ''' </summary>
     Private Sub Get_Tabela_Preco()
+        Dim W_R As Recordset = Nothing
         Try
             Dim P_Cod_Tabela_Preco As Long
-            Dim W_R As Recordset
             Dim Mysql As String
             If Not IsNumeric(txt_Produto.Text) Then
                 Exit Sub
@@ -399,6 +400,10 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbCrLf &
                              "Natureza do Evento " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            If W_R IsNot Nothing AndAlso W_R.State = ObjectStateEnum.adStateOpen Then
+                W_R.Close()
+            End If
         End Try
     End Sub
 End Class
