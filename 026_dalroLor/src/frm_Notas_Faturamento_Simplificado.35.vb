@@ -25,6 +25,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
     ''' form.
     ''' </summary>
     Private Sub Get_Condicao_Especial()
+        Dim Rst_Rec As Recordset = Nothing
         Try
             Dim CD_FORMA_PAGAMENTO_RECALCULO As String
 
@@ -56,7 +57,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
             ' run.
             If Not IsNumeric(CD_FORMA_PAGAMENTO_RECALCULO) Then Exit Sub
 
-            Dim Rst_Rec As New Recordset
+            Rst_Rec = New Recordset
             Dim Comando_SQL As String
 
             With Rst_Rec
@@ -146,6 +147,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
             Formata_Campos()
 
         Catch ex As Exception
+            If Rst_Rec IsNot Nothing AndAlso Rst_Rec.State = 1 Then Rst_Rec.Close()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 
         End Try
@@ -251,8 +253,8 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
 
             Ds_OBS_Grade_Tributaria = ""
 
-            ' The reductions are looked up with cme as it stands before this call. The grid's
-            ' CD_CME_SAIDA is only taken further down.
+            ' The reductions are looked up with cme as it stands before this call, and again
+            ' further down when the grid's CD_CME_SAIDA replaces it.
             BuscarReducoesICMSGradeTributariaNatureza()
 
             If Ds_Grade_Tributaria.Tables.Count > 0 Then
@@ -265,6 +267,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                         If IsNumeric(Ds_Grade_Tributaria.Tables(0).Rows(0).Item("CD_CME_SAIDA").ToString) Then
                             cme = CInt(Ds_Grade_Tributaria.Tables(0).Rows(0).Item("CD_CME_SAIDA").ToString)
                             descricaoCme = Ds_Grade_Tributaria.Tables(0).Rows(0).Item("DS_CME_SAIDA").ToString
+                            BuscarReducoesICMSGradeTributariaNatureza()
                         End If
                     End If
 
