@@ -74,7 +74,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
 						End If
 					End If
 
-                ElseIf Convert.ToDouble(aliquotaIcms) <= 0 Then
+                Else
                     If Ds_UF_Entidade = Ds_UF_Filial Then
                         Application.DoEvents()
                         aliquotaIcms = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "AL_ICMS_DENTRO", "SEL_PESQUISA_UF_FILIAL_NOTA_FATURAMENTO", "CD_LANCAMENTO = " & lbl_Cod.Text, "", "")
@@ -110,7 +110,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                         Else
                             margemSt = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "NR_MARGEM_SITUACAO_TRIBUTARIA", "TBL_MATERIAIS", "CD_MATERIAL = " & txt_Produto.Text, "", "")
                         End If
-                    ElseIf Nr_Metodo_Calculo_ST_Base = 1 Then
+                    Else
                         If CD_TRIBUTACAO = 4 Then
                             If Ds_UF_Entidade = Ds_UF_Filial Then
                                 margemSt = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "NR_MARGEM_SITUACAO_TRIBUTARIA_SIMPLES", "TBL_MATERIAIS", "CD_MATERIAL = " & txt_Produto.Text, "", "")
@@ -317,6 +317,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
 				End If
 			End If
 		Catch Ex As Exception
+			Zerar_Valores_Rateio = False
 			Call Procedures.Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 		End Try
 	End Function
