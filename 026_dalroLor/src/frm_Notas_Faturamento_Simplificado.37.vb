@@ -11,6 +11,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
     Private Function Gerar_Produtos_Ficha_Tecnica_Faturar() As Boolean
 
         Gerar_Produtos_Ficha_Tecnica_Faturar = False
+        Dim RsFicha_Tecnica As ADODB.Recordset = Nothing
         Try
             Formata_Campos()
 
@@ -34,7 +35,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
 
                 Dim Sql As String = ""
 
-                Dim RsFicha_Tecnica As New ADODB.Recordset
+                RsFicha_Tecnica = New ADODB.Recordset
                 Dim XTemNotaTecnica As Boolean = False
 
                 Dim RsFicha_Tecnica_Temnota As New ADODB.Recordset
@@ -171,6 +172,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
         Catch ex As Exception
             ' Errors are reported, not rethrown. Rows already inserted for earlier components are
             ' not undone here.
+            If RsFicha_Tecnica IsNot Nothing AndAlso RsFicha_Tecnica.State = ADODB.ObjectStateEnum.adStateOpen Then RsFicha_Tecnica.Close()
             Trata_Erros(ex.Message + vbCrLf + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
 
