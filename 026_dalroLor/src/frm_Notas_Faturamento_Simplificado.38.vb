@@ -9,6 +9,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
     ''' code skips every lookup and leaves both fields as passed in.
     ''' </summary>
     Private Sub Busca_Natureza_Impostos_Produtos(ByVal Impostos_Produtos As Impostos_Produtos)
+        Dim RecSel As ADODB.Recordset = Nothing
         Try
             Application.DoEvents()
 
@@ -17,7 +18,6 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
             ' to compare.
             Dim CD_SubGrupo As String = 0
             Dim Codigo_Material As String = Impostos_Produtos.Produto
-            Dim RecSel As ADODB.Recordset
 
             RecSel = New ADODB.Recordset
             RecSel.ActiveConnection = CnBanco
@@ -168,6 +168,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
             ' Errors are reported and not rethrown. The caller keeps whatever fields were set
             ' before the failure.
             Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+            If RecSel IsNot Nothing AndAlso RecSel.State = 1 Then RecSel.Close()
         End Try
     End Sub
 
