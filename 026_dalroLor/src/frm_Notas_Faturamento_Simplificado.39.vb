@@ -365,7 +365,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
         Catch ex As Exception
             ' On the unavailable-quantity error the pending row is left as is. Any other error
             ' discards the edit.
-            If Not ex.Message.Contains("Quantidade Solicitada Indisponível") Then
+            If Not ex.Message.Contains("Quantidade Solicitada Indisponível") AndAlso TbNotaFaturamentoItens.State = 1 AndAlso Not TbNotaFaturamentoItens.BOF AndAlso Not TbNotaFaturamentoItens.EOF Then
                 TbNotaFaturamentoItens.CancelUpdate()
             End If
             Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, Me.Name)
