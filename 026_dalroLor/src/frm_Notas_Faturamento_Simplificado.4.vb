@@ -386,6 +386,7 @@ Prosseguir:
                         Sql = String.Empty
 
                         If .RecordCount = 0 Then
+                            Me.lbl_Frete.Text = ""
                             Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Frete, "Nenhum Registro com este Código", ErrorIconAlignment.MiddleLeft)
                         Else
                             Me.lbl_Frete.Text = .Fields("DS_FRETE").Value
