@@ -293,6 +293,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                         X_Valor_Margem = X_Valor_Venda / txt_VlUnitario.Text * 100
 
                         If CDbl(X_Valor_Venda) < CDbl(X_MARGEM_MINIMA) Then
+                            .Close()
 
                             MsgBox("Valor de Venda não Pode ser Inferior a Margem Mínima de Venda do Produto.Verifique as Configurações do Produto.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
 
@@ -368,6 +369,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                         X_Valor_Margem = X_Valor_Venda / txt_VlUnitario.Text * 100
 
                         If CDbl(X_Valor_Venda) < CDbl(X_MARGEM_MINIMA_Subgrupo) Then
+                            .Close()
 
                             MsgBox("Valor de Venda não Pode ser Inferior a Margem Mínima de Venda do Produto.Verifique as Configurações do Produto.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
 
