@@ -120,7 +120,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                         System.Windows.Forms.Application.DoEvents()
 
                         If .State = 1 Then .Close()
-                        _Select = "SELECT * FROM DBO.TBL_ENTIDADES_VENDEDORES_COMISSOES WHERE CD_VENDEDOR = " & _CodigoVendedor & " AND CD_SUBGRUPO = " & _CodigoSubGrupoProduto
+                        _Select = "SELECT * FROM DBO.TBL_ENTIDADES_VENDEDORES_COMISSOES WHERE CD_VENDEDOR = " & _CodigoVendedor & " AND CD_SUBGRUPO = " & CodigoOuNulo(_CodigoSubGrupoProduto)
                         Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, ADOComissaoVendedor, _Select)
                         _Select = String.Empty
 
@@ -237,7 +237,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
             Provider_Erro(frm_Principal.ErrorProvider, txt_VlUnitario, "O Valor Unitário deve ser Maior que Zero.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
         End If
         If CDbl(txt_VlDesconto_Item.Text) > CDbl(ed_VlTotal_Item.Text) Then
-            Provider_Erro(frm_Principal.ErrorProvider, txt_VlDesconto, "Valor do Desconto não pode ser Maior que o Valor Total.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
+            Provider_Erro(frm_Principal.ErrorProvider, txt_VlDesconto_Item, "Valor do Desconto não pode ser Maior que o Valor Total.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
         End If
         If CDbl(txt_PrDesconto.Text) > 100 Then
             Provider_Erro(frm_Principal.ErrorProvider, txt_PrDesconto, "Percentual de Desconto não pode ser Maior que 100%.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
@@ -254,6 +254,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
         If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) Then
             MsgBox("Existem Campos que ainda não Foram Válidados. Favor Corrigir!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
             Seta_Foco_Erro(frm_Principal.ErrorProvider, Me)
+            _camposSeremValidados = True
             Return False
         End If
 
