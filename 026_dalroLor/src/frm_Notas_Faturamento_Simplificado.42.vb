@@ -116,11 +116,14 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
         If Not IsDBNull(campoImagem) Then
 
             Dim byteImagem As Byte() = DirectCast(campoImagem, Byte())
-            Dim resultante As New IO.MemoryStream(byteImagem)
+            Dim anterior As Image = imgProduto.Image
+            Using resultante As New IO.MemoryStream(byteImagem), origem As Image = System.Drawing.Image.FromStream(resultante)
 
-            ' The image is stretched to exactly 164x180, whatever its aspect ratio.
-            imgProduto.Image = CType(New Bitmap(System.Drawing.Image.FromStream(resultante), New Size(164, 180)), Image)
+                ' The image is stretched to exactly 164x180, whatever its aspect ratio.
+                imgProduto.Image = CType(New Bitmap(origem, New Size(164, 180)), Image)
+            End Using
             Me._imagemCarregada = imgProduto.Image
+            If anterior IsNot Nothing Then anterior.Dispose()
         Else
             imgProduto.Image = Nothing
             Me._imagemCarregada = Nothing
@@ -259,6 +262,8 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
 
         Catch EX As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento:  " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            If rs.State = 1 Then rs.Close()
         End Try
     End Function
 
@@ -294,6 +299,8 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
 
         Catch EX As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento:  " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            If rs.State = 1 Then rs.Close()
         End Try
     End Function
 
