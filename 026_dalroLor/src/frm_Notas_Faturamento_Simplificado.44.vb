@@ -149,43 +149,45 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                         sSql = "SELECT CD_LOTE, DS_LOTE, CD_SAFRA, DS_SAFRA, DS_ESPECIE, DS_NOME_TECNICO_EMBARQUE, DS_PENEIRA, DS_CERTIFICADO FROM DBO.SEL_LOTES WHERE CD_LOTE = " & txt_Lote.Text
                         Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, TbPesquisa, sSql)
                         sSql = String.Empty
+                        Try
+                            If .RecordCount = 0 Then
+                                Call Provider_Erro(frm_Principal.ErrorProvider, txt_Lote, "Nenhum Registro Encontrado com este Código.", ErrorIconAlignment.MiddleLeft)
+                                ' e is typed As Object so the routine can be called with other
+                                ' arguments; Cancel is set here only when e is a CancelEventArgs.
+                                If TypeOf e Is CancelEventArgs Then
+                                    e.Cancel = True
+                                End If
+                            Else
+                                lblLote.Text = .Fields("DS_LOTE").Value
+                                ' Null lot columns add nothing but their trailing space, so the text
+                                ' keeps runs of blanks: a lot with only a species gives "Lote: L1
+                                ' Espécie: X   ".
+                                strObservacao &= "Lote: " & .Fields("DS_LOTE").Value & " "
+                                strObservacao &= IIf(IsDBNull(.Fields("CD_SAFRA").Value), "", "Safra: " & .Fields("CD_SAFRA").Value) & " "
+                                strObservacao &= IIf(IsDBNull(.Fields("DS_SAFRA").Value), "", .Fields("DS_SAFRA").Value) & " "
+                                strObservacao &= IIf(IsDBNull(.Fields("DS_ESPECIE").Value), "", "Espécie: " & .Fields("DS_ESPECIE").Value) & " "
+                                strObservacao &= IIf(IsDBNull(.Fields("DS_PENEIRA").Value), "", "Peneira: " & .Fields("DS_PENEIRA").Value) & " "
+                                strObservacao &= IIf(IsDBNull(.Fields("DS_CERTIFICADO").Value), "", "Certificado: " & .Fields("DS_CERTIFICADO").Value) & " "
 
-                        If .RecordCount = 0 Then
-                            Call Provider_Erro(frm_Principal.ErrorProvider, txt_Lote, "Nenhum Registro Encontrado com este Código.", ErrorIconAlignment.MiddleLeft)
-                            ' e is typed As Object so the routine can be called with other
-                            ' arguments; Cancel is set here only when e is a CancelEventArgs.
-                            If TypeOf e Is CancelEventArgs Then
-                                e.Cancel = True
+                                ' Any observation typed by the user is replaced by the lot text when
+                                ' they differ.
+                                If strObservacao <> txt_OBS.Text Then
+                                    txt_OBS.Text = strObservacao
+                                End If
+
+                                Call Provider_Erro(frm_Principal.ErrorProvider, txt_Lote, "", ErrorIconAlignment.MiddleLeft)
+
+                                Dim sMensagem As String = String.Empty
+                                ' The lot must also pass VerificarLote for this record and product;
+                                ' its message becomes the field error and focus stays here.
+                                If Not _loteServico.VerificarLote(txt_Codigo.Text, txt_Produto.Text, txt_Lote.Text, sMensagem, Nothing, False) Then
+                                    Call Provider_Erro(frm_Principal.ErrorProvider, txt_Lote, sMensagem, ErrorIconAlignment.MiddleLeft)
+                                    e.Cancel = True
+                                End If
                             End If
-                        Else
-                            lblLote.Text = .Fields("DS_LOTE").Value
-                            ' Null lot columns add nothing but their trailing space, so the text
-                            ' keeps runs of blanks: a lot with only a species gives "Lote: L1
-                            ' Espécie: X   ".
-                            strObservacao &= "Lote: " & .Fields("DS_LOTE").Value & " "
-                            strObservacao &= IIf(IsDBNull(.Fields("CD_SAFRA").Value), "", "Safra: " & .Fields("CD_SAFRA").Value) & " "
-                            strObservacao &= IIf(IsDBNull(.Fields("DS_SAFRA").Value), "", .Fields("DS_SAFRA").Value) & " "
-                            strObservacao &= IIf(IsDBNull(.Fields("DS_ESPECIE").Value), "", "Espécie: " & .Fields("DS_ESPECIE").Value) & " "
-                            strObservacao &= IIf(IsDBNull(.Fields("DS_PENEIRA").Value), "", "Peneira: " & .Fields("DS_PENEIRA").Value) & " "
-                            strObservacao &= IIf(IsDBNull(.Fields("DS_CERTIFICADO").Value), "", "Certificado: " & .Fields("DS_CERTIFICADO").Value) & " "
-
-                            ' Any observation typed by the user is replaced by the lot text when
-                            ' they differ.
-                            If strObservacao <> txt_OBS.Text Then
-                                txt_OBS.Text = strObservacao
-                            End If
-
-                            Call Provider_Erro(frm_Principal.ErrorProvider, txt_Lote, "", ErrorIconAlignment.MiddleLeft)
-
-                            Dim sMensagem As String = String.Empty
-                            ' The lot must also pass VerificarLote for this record and product;
-                            ' its message becomes the field error and focus stays here.
-                            If Not _loteServico.VerificarLote(txt_Codigo.Text, txt_Produto.Text, txt_Lote.Text, sMensagem, Nothing, False) Then
-                                Call Provider_Erro(frm_Principal.ErrorProvider, txt_Lote, sMensagem, ErrorIconAlignment.MiddleLeft)
-                                e.Cancel = True
-                            End If
-                        End If
-                        .Close()
+                        Finally
+                            If .State = 1 Then .Close()
+                        End Try
                     End With
                     TbPesquisa = Nothing
                 Else
@@ -298,7 +300,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
         If txt_Produto.Text <> "" Then
             ' A positive price clears the error; zero or negative leaves any existing error in
             ' place.
-            If CDbl(txt_VlUnitario.Text) > 0 Then
+            If IsNumeric(txt_VlUnitario.Text) AndAlso CDbl(txt_VlUnitario.Text) > 0 Then
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_VlUnitario, "", ErrorIconAlignment.MiddleLeft)
             End If
 
