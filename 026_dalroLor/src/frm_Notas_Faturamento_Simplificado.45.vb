@@ -130,6 +130,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
         formCliente.CpfCnpj = RetornaCpfCnpjFormatado(frm_Notas_Faturamento, UtilitarioTexto.RemoverFormatacaoCnpjCpf(txt_Cliente.Text))
         formCliente.ShowDialog()
         txt_Cliente.Text = formCliente.txtCodigo.Text
+        formCliente.Dispose()
         ValidarCliente()
         txt_FrPagto.Focus()
     End Sub
@@ -150,7 +151,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
             ' The check applies only when the product has a sales packing size. For example, with
             ' packing 6 and quantity 10, 10 is not a multiple, so a multiple is suggested and the
             ' field is flagged.
-            If embalagemProduto > 0 AndAlso Not QuantidadeEhMultiploDaEmbalagem(embalagemProduto, CDbl(txt_NrQuantidade.Text)) Then
+            If embalagemProduto > 0 AndAlso IsNumeric(txt_NrQuantidade.Text) AndAlso Not QuantidadeEhMultiploDaEmbalagem(embalagemProduto, CDbl(txt_NrQuantidade.Text)) Then
                 SugerirQuantidadeMultiplas(embalagemProduto, CDbl(txt_NrQuantidade.Text))
 
                 Provider_Erro(frm_Principal.ErrorProvider, txt_NrQuantidade, "Quantidade informada está fora da embalagem de venda", ErrorIconAlignment.MiddleLeft)
