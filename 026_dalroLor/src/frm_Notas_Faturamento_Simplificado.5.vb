@@ -205,8 +205,8 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                         End If
                     Case "CONSIST e.ISS"
                         ' There is no layout fallback here. Without a stored link, the method ends
-                        ' silently. Cod_Lancamento_RPS goes into the filter as is.
-                        Dim Arquivo As String = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "DS_LINK_IMPRESSAO_RPS_NFSE", "TBL_NOTAS_FATURAMENTO", "CD_LANCAMENTO = " + Cod_Lancamento_RPS + " AND CD_EMPRESA = " + CStr(Codigo_Empresa) + " AND CD_FILIAL = " + CStr(Codigo_Filial), "", "")
+                        ' silently. An empty Cod_Lancamento_RPS becomes 0 in the filter.
+                        Dim Arquivo As String = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "DS_LINK_IMPRESSAO_RPS_NFSE", "TBL_NOTAS_FATURAMENTO", "CD_LANCAMENTO = " + If(Cod_Lancamento_RPS = "", "0", Cod_Lancamento_RPS) + " AND CD_EMPRESA = " + CStr(Codigo_Empresa) + " AND CD_FILIAL = " + CStr(Codigo_Filial), "", "")
                         If Trim(Arquivo) = "" Then
                             Exit Sub
                         End If
@@ -276,7 +276,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                     Case "ISSNET"
                         Call Centra_Relatorio("rel_RPS_ISSNET.lay", "RPS.", "Relatório de RPS", Nothing, "", 0)
                     Case "ISS ONLINE"
-                        Dim Arquivo As String = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "DS_LINK_IMPRESSAO_RPS_NFSE", "TBL_NOTAS_FATURAMENTO", "CD_LANCAMENTO = " + Cod_Lancamento_RPS + " AND CD_EMPRESA = " + CStr(Codigo_Empresa) + " AND CD_FILIAL = " + CStr(Codigo_Filial), "", "")
+                        Dim Arquivo As String = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "DS_LINK_IMPRESSAO_RPS_NFSE", "TBL_NOTAS_FATURAMENTO", "CD_LANCAMENTO = " + If(Cod_Lancamento_RPS = "", "0", Cod_Lancamento_RPS) + " AND CD_EMPRESA = " + CStr(Codigo_Empresa) + " AND CD_FILIAL = " + CStr(Codigo_Filial), "", "")
                         If Trim(Arquivo) = "" Then
                             Exit Sub
                         End If
