@@ -111,6 +111,8 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
 
             If X_Volumes = False Then
                 QtdEtiq = InputBox("Digite a Quantidade de Etiquetas : ", "Quantidade: ", "1")
+            Else
+                QtdEtiq = InputBox("Digite a Quantidade de Volumes : ", "Quantidade: ", "1")
             End If
 
             ' Cancelling the input box returns an empty string, which is not numeric and ends the
