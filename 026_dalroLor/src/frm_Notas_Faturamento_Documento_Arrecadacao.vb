@@ -594,6 +594,7 @@ Sair_Menu:
                     Select Case MsgBox("Salvar Registro?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, My.Application.Info.Title)
                         Case Is = MsgBoxResult.Yes
                             Gravar(0)
+                            If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) = True Then Exit Sub
                     End Select
                 End If
             End If
