@@ -283,7 +283,10 @@ Partial Public Class frm_Notas_Faturamento_Exportacao
                 If btn_Novo.Enabled = False Then Exit Sub
                 ' The save prompt appears only while Editar is disabled.
                 If btn_Editar.Enabled = False Then
-                    If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then Gravar(Nothing)
+                    If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then
+                        Gravar(Nothing)
+                        If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) = True Then Exit Sub
+                    End If
                 End If
             End If
             If Comando = 2 Then
