@@ -22,6 +22,7 @@ Partial Public Class frm_Notas_Faturamento_Configuracoes
                 If Not btn_Editar.Enabled AndAlso MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then
 
                     Gravar(0)
+                    If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) = True Then Exit Sub
 
                 End If
 
