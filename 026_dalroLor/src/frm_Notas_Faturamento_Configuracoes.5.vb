@@ -269,6 +269,7 @@ Partial Public Class frm_Notas_Faturamento_Configuracoes
 
             ' Reached only when a record was found and every field loaded without an exception.
             Controla_Botoes(4)
+            Loading_Fim(False)
 
             frm_Principal.st_Status.Text = "Pronto."
 

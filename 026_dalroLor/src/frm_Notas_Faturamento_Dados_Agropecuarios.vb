@@ -393,6 +393,7 @@ Public Class frm_Notas_Faturamento_Dados_Agropecuarios
             Application.DoEvents()
 
             Controla_Botoes(4)
+            Loading_Fim(False)
 
             frm_Principal.st_Status.Text = "Pronto."
 
