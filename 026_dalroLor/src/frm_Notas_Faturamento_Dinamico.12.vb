@@ -90,7 +90,7 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
                 Fil_Contas_R_Ex = Fil_Contas_R_Ex & String.Format(" AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '{0}', 102) AND CONVERT(DATETIME, '{1}', 102))", Format$(Variaveis.DataInicial, "yyyy-MM-dd"), Format$(Variaveis.DataFinal, "yyyy-MM-dd"))
             End If
 
-            If IsDate(txt_DtLancamento_Final.Text) Then
+            If IsDate(txt_DtLancamento_Inicial.Text) And IsDate(txt_DtLancamento_Final.Text) Then
                 ' The 00:00:00 and 23:59:59 suffixes make the range cover the whole final day,
                 ' because DT_CADASTRO carries a time part.
                 Filtro = Filtro & " AND (DT_CADASTRO BETWEEN CONVERT(DATETIME, '" & Format$(CDate(txt_DtLancamento_Inicial.Text & " 00:00:00"), "yyyyMMdd HH:mm:ss") & "', 102) AND CONVERT(DATETIME, '" & Format$(CDate(txt_DtLancamento_Final.Text & " 23:59:59"), "yyyyMMdd HH:mm:ss") & "', 102))"
