@@ -523,7 +523,8 @@ Partial Public Class frm_Notas_Faturamento_Configuracoes
             ' The placeholder text shown in the field is not validated.
             If txt_Empresa.Text = txt_DescCampo Then Exit Sub
 
-            If IsNumeric(txt_Empresa.Text) Then
+            Dim codigoEmpresa As Long
+            If Long.TryParse(txt_Empresa.Text, codigoEmpresa) Then
 
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Empresa."
                 Application.DoEvents()
@@ -538,7 +539,7 @@ Partial Public Class frm_Notas_Faturamento_Configuracoes
                     ' on it.
                     .CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
-                    Comando = "SELECT CD_EMPRESA, DS_EMPRESA FROM DBO.TBL_EMPRESAS WHERE CD_EMPRESA = " & txt_Empresa.Text
+                    Comando = "SELECT CD_EMPRESA, DS_EMPRESA FROM DBO.TBL_EMPRESAS WHERE CD_EMPRESA = " & codigoEmpresa
 
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbRecordset, Comando)
 
@@ -656,7 +657,8 @@ Partial Public Class frm_Notas_Faturamento_Configuracoes
 
             End If
 
-            If IsNumeric(txt_Filial.Text) Then
+            Dim codigoFilial As Long
+            If Long.TryParse(txt_Filial.Text, codigoFilial) Then
 
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Filial."
                 Application.DoEvents()
@@ -673,7 +675,7 @@ Partial Public Class frm_Notas_Faturamento_Configuracoes
 
                     ' The branch is looked up under the current Codigo_Empresa, not the code typed
                     ' in txt_Empresa.
-                    Comando = "SELECT DS_FILIAL FROM DBO.TBL_EMPRESAS_FILIAIS WHERE CD_FILIAL = " & txt_Filial.Text & " AND CD_EMPRESA = " & Codigo_Empresa
+                    Comando = "SELECT DS_FILIAL FROM DBO.TBL_EMPRESAS_FILIAIS WHERE CD_FILIAL = " & codigoFilial & " AND CD_EMPRESA = " & Codigo_Empresa
 
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbRecordset, Comando)
 

@@ -120,7 +120,8 @@ Partial Public Class frm_Notas_Faturamento_Configuracoes
                 Exit Sub
             End If
 
-            If IsNumeric(txt_Serie_Padrao_Contratos.Text) Then
+            Dim codigoSerie As Long
+            If Long.TryParse(txt_Serie_Padrao_Contratos.Text, codigoSerie) Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Série Padrão Contratos."
                 Application.DoEvents()
                 Dim ObjSql As New ADODB.Recordset
@@ -132,7 +133,7 @@ Partial Public Class frm_Notas_Faturamento_Configuracoes
                     ' must be active and belong to the current company and branch.
                     Sql = "SELECT DS_SERIE " & _
                           "FROM DBO.TBL_EMPRESAS_FILIAIS_SERIE_NOTAS " & _
-                          "WHERE CD_SERIE = " & txt_Serie_Padrao_Contratos.Text & " " & _
+                          "WHERE CD_SERIE = " & codigoSerie & " " & _
                           "AND CD_FILIAL = " & Variaveis.Codigo_Filial & " " & _
                           "AND CD_EMPRESA = " & Variaveis.Codigo_Empresa & " " & _
                           "AND X_ATIVO = 1"
@@ -194,7 +195,8 @@ Partial Public Class frm_Notas_Faturamento_Configuracoes
             If txt_CME_Padrao_Contratos.Text = txt_DescCampo Then
                 Exit Sub
             End If
-            If IsNumeric(txt_CME_Padrao_Contratos.Text) Then
+            Dim codigoCme As Long
+            If Long.TryParse(txt_CME_Padrao_Contratos.Text, codigoCme) Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Natureza Padrão de Contratos."
                 Application.DoEvents()
                 Dim ObjSql As New ADODB.Recordset
@@ -206,7 +208,7 @@ Partial Public Class frm_Notas_Faturamento_Configuracoes
                     ' the current branch is.
                     Sql = "SELECT DS_CME " & _
                           "FROM DBO.TBL_CME " & _
-                          "WHERE (CD_CME = " & txt_CME_Padrao_Contratos.Text & ") " & _
+                          "WHERE (CD_CME = " & codigoCme & ") " & _
                           "AND (CD_EMPRESA = " & Variaveis.Codigo_Empresa & ")"
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, ObjSql, Sql)
                     Sql = String.Empty
@@ -268,7 +270,8 @@ Partial Public Class frm_Notas_Faturamento_Configuracoes
                 Exit Sub
             End If
 
-            If IsNumeric(txt_TipoDoc.Text) Then
+            Dim codigoTipoDoc As Long
+            If Long.TryParse(txt_TipoDoc.Text, codigoTipoDoc) Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tipo de Documento."
                 Application.DoEvents()
                 Dim ObjSql As New ADODB.Recordset
@@ -279,7 +282,7 @@ Partial Public Class frm_Notas_Faturamento_Configuracoes
                     ' Only document types with CD_OPERACAO = 2 in the current company are
                     ' accepted. A type that exists under another operation is reported as not
                     ' found.
-                    Sql = "SELECT DS_TIPODOCUMENTO FROM DBO.SEL_TIPO_DOCUMENTOS WHERE (CD_TIPODOCUMENTO = " & txt_TipoDoc.Text & ") AND (CD_OPERACAO = 2) AND (CD_EMPRESA = " & Variaveis.Codigo_Empresa & ")"
+                    Sql = "SELECT DS_TIPODOCUMENTO FROM DBO.SEL_TIPO_DOCUMENTOS WHERE (CD_TIPODOCUMENTO = " & codigoTipoDoc & ") AND (CD_OPERACAO = 2) AND (CD_EMPRESA = " & Variaveis.Codigo_Empresa & ")"
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, ObjSql, Sql)
                     Sql = String.Empty
                     If .RecordCount = 0 Then
@@ -387,7 +390,8 @@ Partial Public Class frm_Notas_Faturamento_Configuracoes
                 Exit Sub
             End If
 
-            If IsNumeric(txt_Serie_Padrao_NFS.Text) Then
+            Dim codigoSerie As Long
+            If Long.TryParse(txt_Serie_Padrao_NFS.Text, codigoSerie) Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Série Padrão NFS."
                 Application.DoEvents()
                 Dim ObjSql As New ADODB.Recordset
@@ -397,7 +401,7 @@ Partial Public Class frm_Notas_Faturamento_Configuracoes
                     .CursorLocation = ADODB.CursorLocationEnum.adUseClient
                     Sql = "SELECT DS_SERIE " & _
                           "FROM DBO.TBL_EMPRESAS_FILIAIS_SERIE_NOTAS " & _
-                          "WHERE CD_SERIE = " & txt_Serie_Padrao_NFS.Text & " " & _
+                          "WHERE CD_SERIE = " & codigoSerie & " " & _
                           "AND CD_FILIAL = " & Variaveis.Codigo_Filial & " " & _
                           "AND CD_EMPRESA = " & Variaveis.Codigo_Empresa & " " & _
                           "AND X_ATIVO = 1"

@@ -88,9 +88,10 @@ Partial Public Class frm_Notas_Faturamento_Configuracoes
             ' Same early exit as the freight field when the text equals Variaveis.txt_DescCampo.
             If txtClassificacaoClienteNacional.Text = Variaveis.txt_DescCampo Then Exit Sub
 
-            ' Non-numeric text, including empty, skips the query. The label is cleared and no
-            ' error is shown, so leaving the box blank is allowed.
-            If IsNumeric(txtClassificacaoClienteNacional.Text) Then
+            ' Text that is not a whole number, including empty, skips the query. The label is
+            ' cleared and no error is shown, so leaving the box blank is allowed.
+            Dim codigoClassificacao As Long
+            If Long.TryParse(txtClassificacaoClienteNacional.Text, codigoClassificacao) Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Classificação."
                 ' Lets the status text repaint before the blocking query runs. Other pending UI
                 ' messages are also processed at this point.
@@ -108,7 +109,7 @@ Partial Public Class frm_Notas_Faturamento_Configuracoes
                            "FROM " &
                                 "DBO.TBL_ENTIDADES_CLASSIFICACAO " &
                            "WHERE " &
-                                "CD_CLASSIFICACAO = " & txtClassificacaoClienteNacional.Text
+                                "CD_CLASSIFICACAO = " & codigoClassificacao
 
                 Call Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, RecordClassificacao, Condicao)
                 ' The SQL text is cleared once the recordset is open.
@@ -172,7 +173,8 @@ Partial Public Class frm_Notas_Faturamento_Configuracoes
             Dim RecordClassificacao As Recordset
             Dim Condicao As String
 
-            If IsNumeric(txtClassificacaoClienteEstrangeiro.Text) Then
+            Dim codigoClassificacao As Long
+            If Long.TryParse(txtClassificacaoClienteEstrangeiro.Text, codigoClassificacao) Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Classificação."
                 Application.DoEvents()
 
@@ -186,7 +188,7 @@ Partial Public Class frm_Notas_Faturamento_Configuracoes
                            "FROM " &
                                 "DBO.TBL_ENTIDADES_CLASSIFICACAO " &
                            "WHERE " &
-                                "CD_CLASSIFICACAO = " & txtClassificacaoClienteEstrangeiro.Text
+                                "CD_CLASSIFICACAO = " & codigoClassificacao
 
                 Call Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, RecordClassificacao, Condicao)
                 Condicao = String.Empty
@@ -297,7 +299,8 @@ Partial Public Class frm_Notas_Faturamento_Configuracoes
             Dim RecordContaCorrente As Recordset
             Dim Condicao As String
 
-            If IsNumeric(txtContaCorrenteDarf.Text) Then
+            Dim codigoConta As Long
+            If Long.TryParse(txtContaCorrenteDarf.Text, codigoConta) Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Conta Corrente."
                 Application.DoEvents()
 
@@ -312,7 +315,7 @@ Partial Public Class frm_Notas_Faturamento_Configuracoes
                 Condicao = "SELECT DS_CONTA_CORRENTE " &
                            "FROM " &
                                 "DBO.TBL_FINANCEIRO_CONTA_CORRENTE " &
-                           "WHERE X_ATIVO = 1 AND CD_CONTA_CORRENTE = " & txtContaCorrenteDarf.Text
+                           "WHERE X_ATIVO = 1 AND CD_CONTA_CORRENTE = " & codigoConta
 
                 Call Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, RecordContaCorrente, Condicao)
                 Condicao = String.Empty
@@ -383,7 +386,8 @@ Partial Public Class frm_Notas_Faturamento_Configuracoes
 
             ' Same lookup pattern as the bank account: only active histories (X_ATIVO = 1) are
             ' found, and a numeric code with no match cancels validation.
-            If IsNumeric(txtHistoricoContabilDarf.Text) Then
+            Dim codigoHistorico As Long
+            If Long.TryParse(txtHistoricoContabilDarf.Text, codigoHistorico) Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Histórico Contábil."
                 Application.DoEvents()
 
@@ -396,7 +400,7 @@ Partial Public Class frm_Notas_Faturamento_Configuracoes
                 Condicao = "SELECT DS_HISTORICO " &
                            "FROM " &
                                 "DBO.TBL_CONTABIL_HISTORICO " &
-                           "WHERE X_ATIVO = 1 AND CD_HISTORICO = " & txtHistoricoContabilDarf.Text
+                           "WHERE X_ATIVO = 1 AND CD_HISTORICO = " & codigoHistorico
 
                 Call Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, RecordSensor, Condicao)
                 Condicao = String.Empty
@@ -439,7 +443,8 @@ Partial Public Class frm_Notas_Faturamento_Configuracoes
                 Exit Sub
             End If
 
-            If IsNumeric(txtContaContabilDarf.Text) Then
+            Dim codigoConta As Long
+            If Long.TryParse(txtContaContabilDarf.Text, codigoConta) Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Conta Contábil."
                 Application.DoEvents()
 
@@ -452,7 +457,7 @@ Partial Public Class frm_Notas_Faturamento_Configuracoes
                 Condicao = "SELECT DS_CONTA " &
                            "FROM " &
                                 "DBO.TBL_CONTABIL_PLANO_CONTAS " &
-                           "WHERE X_ATIVO = 1 AND CD_CONTA = " & txtContaContabilDarf.Text
+                           "WHERE X_ATIVO = 1 AND CD_CONTA = " & codigoConta
 
                 Call Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, RecordSensor, Condicao)
                 Condicao = String.Empty
