@@ -112,15 +112,15 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
             ' The message's first 20 characters are looked up in the message itself, so inicio_Obs
             ' is always 0. The Substring calls below therefore return the whole of txt_OBS.
             Dim inicio_Obs As Integer = (mensagemSimplesNacional.ToString().IndexOf(mensagemSimplesNacional.ToString.Substring(0, 20)))
-            If Not txt_OBS.Text = "" AndAlso mensagemSimplesNacional.Length < txt_OBS.Text.Length AndAlso txt_OBS.Text.Length > (mensagemSimplesNacional.Length) Then
-                ' When the existing notes are longer than the message, they are kept as they are
-                ' and no message is added.
+            If Not txt_OBS.Text = "" AndAlso mensagemSimplesNacional.Length < txt_OBS.Text.Length AndAlso txt_OBS.Text.Contains(mensagemSimplesNacional.ToString()) Then
+                ' When the existing notes are longer than the message and already contain it, they
+                ' are kept as they are and no message is added.
                 obsmensagem = txt_OBS.Text.Substring(inicio_Obs, txt_OBS.Text.Length)
                 txt_OBS.Text = obsmensagem
 
-            ElseIf Not (txt_OBS.Text = "") AndAlso (mensagemSimplesNacional.Length > txt_OBS.Text.Length) Then
-                ' When the existing notes are shorter than the message, the message is appended
-                ' directly with no separator.
+            ElseIf Not (txt_OBS.Text = "") AndAlso (mensagemSimplesNacional.Length <> txt_OBS.Text.Length) Then
+                ' When the existing notes are shorter than the message, or longer without holding
+                ' it, the message is appended directly with no separator.
                 obsmensagem = txt_OBS.Text.Substring(inicio_Obs, txt_OBS.Text.Length)
                 txt_OBS.Text = obsmensagem & mensagemSimplesNacional.ToString()
 
