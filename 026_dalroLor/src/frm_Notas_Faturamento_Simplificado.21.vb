@@ -563,7 +563,7 @@ usuarioTemPermissao:
         End Try
     End Function
 
-    Private Sub txt_VlDesconto_TextChanged(sender As Object, e As EventArgs) Handles txt_VlDesconto.TextAlignChanged
+    Private Sub txt_VlDesconto_TextChanged(sender As Object, e As EventArgs) Handles txt_VlDesconto.TextChanged
         X_Alterou_Valores = True
     End Sub
 
