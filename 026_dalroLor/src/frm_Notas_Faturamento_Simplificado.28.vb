@@ -278,7 +278,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                                     End If
                                 End If
                             End If
-                        ElseIf X_Controle_por_Almoxarifado = 1 Then
+                        ElseIf X_Controle_por_Almoxarifado = 1 AndAlso X_Cod_Almoxarifado > 0 Then
                             '
                             ' verifica almoxarifado e gera log do estoque insuficiente
                             '
@@ -405,9 +405,8 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                             ' Reached when the stock query found no rows and the warehouse branch
                             ' was not taken. X_Cod_Lote always holds numeric text here after the
                             ' normalisation above, so items with lot 0 also land here and are
-                            ' logged as lacking the lot. If X_Controle_por_Almoxarifado is 1 and
-                            ' the item's warehouse is 0, the branch above matched instead, and the
-                            ' item is not logged at all.
+                            ' logged as lacking the lot. This includes items whose warehouse is 0
+                            ' when X_Controle_por_Almoxarifado is 1.
                             If RegistroSepr Then
                                 If Trim(X_Msg_Erro) <> "" Then
                                     X_Msg_Erro = X_Msg_Erro & vbCrLf & vbCrLf &
