@@ -188,6 +188,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
 
                     If .RecordCount = 0 Then
 
+                        lbl_Moeda.Text = ""
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_Moeda, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
                     Else
 
@@ -514,6 +515,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
 
                     If .RecordCount = 0 Then
 
+                        lbl_OBSSped.Text = ""
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_OBSSped, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
                     Else
 
