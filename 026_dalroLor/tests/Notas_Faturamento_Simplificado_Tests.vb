@@ -1,0 +1,69 @@
+Imports System.Reflection
+Imports dalroLor
+
+''' <summary>
+''' The simplified invoice screen (frm_Notas_Faturamento_Simplificado), against a schema of this test in the PostgreSQL
+''' test database (SQL Server's dialect translated: DBO.). Each message box is answered by closing it.
+''' </summary>
+Public Class Notas_Faturamento_Simplificado_Tests
+
+    Private Const Esquema As String = "i77g6_teste"
+
+    ''' <summary>Runs Acao on a connection to this test's schema, which Tabelas fills first and which is dropped after.</summary>
+    Private Shared Function Com_Banco(Tabelas As String, Acao As Action) As List(Of String)
+        Return Tela_Teste.Executar(
+            Sub()
+                Tela_Teste.Principal_Sem_Login()
+                System.Configuration.ConfigurationManager.RefreshSection("connectionStrings")
+                Runtime.CompilerServices.RuntimeHelpers.RunClassConstructor(GetType(Funcoes).TypeHandle)
+                ConexaoBd.CnBanco = New ADODB.Connection
+                ConexaoBd.CnBanco.Open(Tela_Teste.Conexao())
+                Tela_Teste.Traduzir_Comandos(ConexaoBd.CnBanco, Function(Sql) Replace(Sql, "DBO.", "", Compare:=CompareMethod.Text))
+                Try
+                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS " & Esquema & " CASCADE")
+                    ConexaoBd.CnBanco.Execute("CREATE SCHEMA " & Esquema)
+                    ConexaoBd.CnBanco.Execute("SET search_path TO " & Esquema)
+                    ConexaoBd.CnBanco.Execute(Tabelas)
+                    Variaveis.Codigo_Empresa = 1
+                    Variaveis.Codigo_Filial = 1
+                    Variaveis.Codigo_Usuario = 1
+                    Acao()
+                Finally
+                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS " & Esquema & " CASCADE")
+                    ConexaoBd.CnBanco.Close()
+                    Tela_Teste.Definir_Principal(Nothing)
+                End Try
+            End Sub)
+    End Function
+
+    ''' <summary>
+    ''' The screen as its designer builds it (the Form, then its controls and their Handles), without the constructor's
+    ''' services, whose data context Mono no longer finds configured once a screen was built in this run.
+    ''' </summary>
+    Private Shared Function Tela_Simplificada() As frm_Notas_Faturamento_Simplificado
+        Dim Tela = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(frm_Notas_Faturamento_Simplificado)), frm_Notas_Faturamento_Simplificado)
+        GetType(Form).GetConstructor(Type.EmptyTypes).Invoke(Tela, Nothing)
+        GetType(frm_Notas_Faturamento_Simplificado).GetMethod("InitializeComponent", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Tela, Nothing)
+        Return Tela
+    End Function
+
+    ''' <summary>
+    ''' Only the discount typed on an invoice: the screen marks its values as changed, so saving writes the discount
+    ''' (VL_DESCONTO is written only when that mark is set).
+    ''' </summary>
+    <Fact>
+    Public Sub Desconto_digitado_marca_os_valores_para_gravar()
+        Dim Alterou As Boolean
+        Com_Banco("SELECT 1",
+            Sub()
+                Using Tela = Tela_Simplificada()
+                    Dim Marca = GetType(frm_Notas_Faturamento_Simplificado).GetField("X_Alterou_Valores", BindingFlags.Instance Or BindingFlags.NonPublic)
+                    Marca.SetValue(Tela, False)
+                    Achar(Of TextBox)(Tela, "txt_VlDesconto").Text = "10,00"
+                    Alterou = CBool(Marca.GetValue(Tela))
+                End Using
+            End Sub)
+        Assert.True(Alterou)
+    End Sub
+
+End Class
