@@ -87,15 +87,16 @@ Partial Public Class frm_Notas_Faturamento_Itens
 
                 ' The inner join excludes customers without a salesperson, so CD_VENDEDOR is never
                 ' null when a row returns. The salesperson qualifies only when DS_FILIAIS_ACESSO
-                ' is null, equals Codigo_Filial, or contains Codigo_Filial next to a semicolon.
+                ' is null, equals Codigo_Filial, or holds Codigo_Filial as a whole semicolon-separated entry.
                 Cmd = "SELECT DBO.TBL_ENTIDADES.CD_ENTIDADE, DBO.TBL_ENTIDADES.CD_VENDEDOR, TBL_ENTIDADES_1.DS_ENTIDADE " &
                      "FROM DBO.TBL_ENTIDADES " &
                      "INNER JOIN DBO.TBL_ENTIDADES AS TBL_ENTIDADES_1 ON DBO.TBL_ENTIDADES.CD_VENDEDOR = TBL_ENTIDADES_1.CD_ENTIDADE " &
                      "WHERE (DBO.TBL_ENTIDADES.CD_ENTIDADE = " & Valor_Inteiro_Sql(frm_Notas_Faturamento.txt_Cliente.Text) & ") " &
                      "AND (TBL_ENTIDADES_1.DS_FILIAIS_ACESSO IS NULL OR " &
                      "TBL_ENTIDADES_1.DS_FILIAIS_ACESSO = '" & Codigo_Filial & "' OR " &
-                     "TBL_ENTIDADES_1.DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "%' OR " &
-                     "TBL_ENTIDADES_1.DS_FILIAIS_ACESSO LIKE '%" & Codigo_Filial & ";%')"
+                     "TBL_ENTIDADES_1.DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & ";%' OR " &
+                     "TBL_ENTIDADES_1.DS_FILIAIS_ACESSO LIKE '" & Codigo_Filial & ";%' OR " &
+                     "TBL_ENTIDADES_1.DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "')"
 
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rsTemp, Cmd)
 
