@@ -34,6 +34,8 @@ Partial Public Class frm_Notas_Faturamento_Itens
     Private Sub txt_Produto_Validating(ByVal sender As Object, _
                                           ByVal e As System.ComponentModel.CancelEventArgs)
 
+        Dim rs_Itens As Recordset = Nothing
+
         Try
 
             'VERIFICA SE CODIGO DO MATERIAL FOI PREENCHIDO
@@ -56,10 +58,10 @@ Partial Public Class frm_Notas_Faturamento_Itens
             ' DoEvents lets the status text repaint before the lookup blocks the UI thread.
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Material." : Application.DoEvents()
 
-                Dim rs_Itens As Recordset
                 ' The branch filter accepts a product that has no branch, one whose branch matches
                 ' exactly, or one whose semicolon-separated list contains the branch. For example,
-                ' with branch 3, the value "1;3" matches '%;{1}%' and "3;5" matches '%{2};%'. The
+                ' with branch 3, the value "1;3" matches '%;{1}', "1;3;5" matches '%;{2};%' and
+                ' "3;5" matches '{2};%'. The
                 ' query never returns service items, type '07' items or inactive products.
                 Dim Sql As String = "SELECT CD_MATERIAL, " & _
                                                "DS_MATERIAL, " & _
@@ -140,6 +142,8 @@ Partial Public Class frm_Notas_Faturamento_Itens
                         ' product shows no reminder. On refusal the method returns without
                         ' resetting the other fields.
                         If Not Get_Produto_Autorizado(ed_Cliente.Text, txt_Produto.Text, txt_Produto, Me) Then
+                            rs_Itens.Close() : rs_Itens = Nothing
+                            Loading_Fim(False)
                             Exit Sub
                         Else
                             If CType(.Fields("X_LEMBRETE_VENDA_OBS").Value, Boolean) = True Then
@@ -170,7 +174,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
                             Exit Sub
                         End If
 
-                        If X_Nome_Venda_Produto Then
+                        If X_Nome_Venda_Produto AndAlso Not IsDBNull(.Fields("DS_MATERIAL_NF").Value) Then
                             lbl_Produto.Text = .Fields("DS_MATERIAL_NF").Value
                         Else
                             lbl_Produto.Text = .Fields("DS_MATERIAL").Value
@@ -406,18 +410,20 @@ Partial Public Class frm_Notas_Faturamento_Itens
                                 .ActiveConnection = CnBanco
                                 .CursorLocation = CursorLocationEnum.adUseClient
                             End With
-                            Sql = "SELECT DS_GRUPO_EMBARQUE, NR_CLASSE_RISCO, NR_ONU FROM DBO.TBL_MATERIAIS_SUBGRUPO WHERE CD_SUBGRUPO = " & X_Codigo_SubGrupo
+                            Sql = "SELECT DS_GRUPO_EMBARQUE, NR_CLASSE_RISCO, NR_ONU FROM DBO.TBL_MATERIAIS_SUBGRUPO WHERE CD_SUBGRUPO = " & Val(X_Codigo_SubGrupo)
                             Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rs_Subgrupo, Sql)
                              Sql = String.Empty
-                            If IsDBNull(rs_Subgrupo.Fields("DS_GRUPO_EMBARQUE").Value) = False Then
-                                txt_OBS.Text = txt_OBS.Text & "Grupo Embarque. " & rs_Subgrupo.Fields("DS_GRUPO_EMBARQUE").Value & " "
-                            End If
-                            If IsDBNull(rs_Subgrupo.Fields("NR_CLASSE_RISCO").Value) = False Then
-                                txt_OBS.Text = txt_OBS.Text & "Classe Risco: " & rs_Subgrupo.Fields("NR_CLASSE_RISCO").Value & " "
-                            End If
+                            If rs_Subgrupo.RecordCount > 0 Then
+                                If IsDBNull(rs_Subgrupo.Fields("DS_GRUPO_EMBARQUE").Value) = False Then
+                                    txt_OBS.Text = txt_OBS.Text & "Grupo Embarque. " & rs_Subgrupo.Fields("DS_GRUPO_EMBARQUE").Value & " "
+                                End If
+                                If IsDBNull(rs_Subgrupo.Fields("NR_CLASSE_RISCO").Value) = False Then
+                                    txt_OBS.Text = txt_OBS.Text & "Classe Risco: " & rs_Subgrupo.Fields("NR_CLASSE_RISCO").Value & " "
+                                End If
 
-                            If IsDBNull(rs_Subgrupo.Fields("NR_ONU").Value) = False Then
-                                txt_OBS.Text = txt_OBS.Text & "ONU: " & rs_Subgrupo.Fields("NR_ONU").Value & " "
+                                If IsDBNull(rs_Subgrupo.Fields("NR_ONU").Value) = False Then
+                                    txt_OBS.Text = txt_OBS.Text & "ONU: " & rs_Subgrupo.Fields("NR_ONU").Value & " "
+                                End If
                             End If
 
                             rs_Subgrupo.Close() : rs_Subgrupo = Nothing
@@ -430,6 +436,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
                             ' The monthly limit is checked with the quantity typed at this moment.
                             ' A refusal returns before taxes, stock and warehouse are filled.
                             If Not Limite_Venda_Mes(Cliente, Produto, qtd, dt, 1) Then
+                                rs_Itens.Close() : rs_Itens = Nothing
                                 Loading_Fim(False)
                                 Exit Sub
                             End If
@@ -649,6 +656,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
         Catch ex As Exception
             ' Errors from any step, including the database queries, are reported here. e.Cancel
             ' stays unset, so focus can leave the field.
+            If rs_Itens IsNot Nothing AndAlso rs_Itens.State = 1 Then rs_Itens.Close()
             Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & (System.Reflection.MethodBase.GetCurrentMethod().Name), Me.Name, Nothing)
         End Try
 
