@@ -177,14 +177,14 @@ Partial Public Class frm_Notas_Faturamento_Itens
                     Else
                         If IsNumeric(WCD_LOTE) Then
                             If Trim(mensagemRazaoDiferente) <> "" Then
-                                mensagemRazaoDiferente = mensagemRazaoDiferente & vbCrLf & vbCrLf & "Estoque Disponível: " & .Fields("NR_ESTOQUE_DISPONIVEL").Value & vbCrLf &
+                                mensagemRazaoDiferente = mensagemRazaoDiferente & vbCrLf & vbCrLf & "Estoque Disponível: " & "0,00" & vbCrLf &
                                                         "Quantidade Solicitada: " & WNR_QUANTIDADE & vbCrLf &
-                                                        "PRODUTO: " & .Fields("CD_MATERIAL").Value & " - " & .Fields("DS_MATERIAL").Value & vbCrLf &
+                                                        "PRODUTO: " & WCD_MATERIAL & vbCrLf &
                                                         "LOTE: " & WCD_LOTE
                             Else
-                                mensagemRazaoDiferente = "Não Existe Estoque para o Lote Solicitado." & vbCrLf & vbCrLf & "Estoque Disponível: " & .Fields("NR_ESTOQUE_DISPONIVEL").Value & vbCrLf &
+                                mensagemRazaoDiferente = "Não Existe Estoque para o Lote Solicitado." & vbCrLf & vbCrLf & "Estoque Disponível: " & "0,00" & vbCrLf &
                                                 "Quantidade Solicitada: " & WNR_QUANTIDADE & vbCrLf &
-                                                "PRODUTO: " & .Fields("CD_MATERIAL").Value & " - " & .Fields("DS_MATERIAL").Value & vbCrLf &
+                                                "PRODUTO: " & WCD_MATERIAL & vbCrLf &
                                                 "LOTE: " & WCD_LOTE
                             End If
                         End If
@@ -231,10 +231,10 @@ Partial Public Class frm_Notas_Faturamento_Itens
                                 End If
                             Else
                                 If Trim(mensagemRazaoDiferente) <> "" Then
-                                    mensagemRazaoDiferente = mensagemRazaoDiferente & vbCrLf & vbCrLf & "Estoque Disponível: " & .Fields("NR_ESTOQUE_DISPONIVEL").Value & vbCrLf &
+                                    mensagemRazaoDiferente = mensagemRazaoDiferente & vbCrLf & vbCrLf & "Estoque Disponível: " & "0,00" & vbCrLf &
                                             "Quantidade Solicitada: " & WNR_QUANTIDADE & vbCrLf &
-                                            "PRODUTO: " & .Fields("CD_MATERIAL").Value & " - " & .Fields("DS_MATERIAL").Value & vbCrLf &
-                                            "ALMOXARIFADO: " & .Fields("CD_ALMOXARIFADO").Value & " - " & .Fields("DS_ALMOXARIFADO").Value
+                                            "PRODUTO: " & WCD_MATERIAL & vbCrLf &
+                                            "ALMOXARIFADO: " & WCD_ALMOXARIFADO
                                 Else
                                     ' No warehouse row was returned, so the text uses the local
                                     ' material and warehouse codes with zero stock.
