@@ -484,8 +484,8 @@ Public Class frm_Notas_Faturamento_Itens_Comissao
                 End If
             End With
 
-            ' The header and totals are reloaded here too, because the Shown handler skips them
-            ' when the form opens directly on a record.
+            ' The header and totals are reloaded here too, because the Shown handler skips the
+            ' totals when the form opens directly on a record.
             Call Carrega_Dados_Cabecalho()
             Call Carrega_Totais_Itens()
             ' Comando 4 also takes the audit snapshot of the loaded data. Changes are compared
@@ -687,7 +687,8 @@ Public Class frm_Notas_Faturamento_Itens_Comissao
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
-                Sql = "SELECT * FROM DBO.TBL_NOTAS_FATURAMENTO_ITENS_COMISSOES WHERE (CD_LANCAMENTO = " & CLng(Me.ed_Lancamento.Text) & ") ORDER BY CD_ITEM"
+                Sql = "SELECT * FROM DBO.TBL_NOTAS_FATURAMENTO_ITENS_COMISSOES WHERE (CD_LANCAMENTO = " & CLng(Me.ed_Lancamento.Text) & ") AND " &
+                      "(CD_ITEM_VENDA = " & Me.lab_NrItem_Venda.Text & ") ORDER BY CD_ITEM"
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, TbAtualizacao_Iiens, Sql)
                 Sql = ""
 
@@ -833,9 +834,11 @@ Public Class frm_Notas_Faturamento_Itens_Comissao
         Try
             Select Case frm_Nome
                 Case "CHAMOU_CADASTRO"
-                    ' When another screen opens this one to show a specific entry, only Localizar
-                    ' runs. Localizar loads the header and totals itself.
+                    ' When another screen opens this one to show a specific entry, the grid header
+                    ' and the header data are set up before Localizar, which loads the totals itself.
                     If Codigo_Pesquisado > 0 Then
+                        Call Alinha_Header()
+                        Call Carrega_Dados_Cabecalho()
                         Call Me.Localizar()
                         Exit Sub
                     End If
@@ -1029,7 +1032,7 @@ Public Class frm_Notas_Faturamento_Itens_Comissao
                 Exit Sub
             End If
 
-            If Me.txt_PrComissao.Text > 0 Then
+            If IsNumeric(Me.txt_PrComissao.Text) AndAlso Me.txt_PrComissao.Text > 0 Then
                 Call Provider_Erro(frm_Principal.ErrorProvider, Me.txt_PrComissao, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
             End If
 
