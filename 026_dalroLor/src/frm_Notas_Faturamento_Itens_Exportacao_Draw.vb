@@ -346,6 +346,7 @@ Public Class frm_Notas_Faturamento_Itens_Exportacao_Draw
 
                     .AddNew()
                     .Fields("CD_USUARIO").Value = Codigo_Usuario
+                    .Fields("DT_CADASTRO").Value = Busca_DataHora_Servidor(4)
                     ' CD_ITEM is numbered per invoice and sale item. ed_Lancamento is filled from
                     ' the same invoice label.
                     ed_Item.Text = Busca_MaxItem("CD_ITEM", "TBL_NOTAS_FATURAMENTO_ITENS_EXPORTACAO", "CD_LANCAMENTO = " & frm_Notas_Faturamento.lbl_Cod.Text & " AND CD_ITEM_NF = " & CDbl(lab_NrItem_Venda.Text))
@@ -357,7 +358,6 @@ Public Class frm_Notas_Faturamento_Itens_Exportacao_Draw
                 .Fields("CD_ITEM").Value = ed_Item.Text
                 .Fields("CD_USUARIOAT").Value = Codigo_Usuario
 
-                .Fields("DT_CADASTRO").Value = Busca_DataHora_Servidor(4)
                 .Fields("DT_ATUALIZACAO").Value = Busca_DataHora_Servidor(4)
 
                 If Trim$(txt_NrDeclaracao.Text) <> "" Then
@@ -725,7 +725,7 @@ Public Class frm_Notas_Faturamento_Itens_Exportacao_Draw
 
                     Do While Not .EOF
 
-                        ' Rows are renumbered from 1 in the order the recordset returns them. For
+                        ' Rows are renumbered from 1 in ascending CD_ITEM order. For
                         ' example, if item 2 of 1,2,3,4 was deleted and the rest arrive as 1,3,4,
                         ' they become 1,2,3. In that ascending order a new number is never above
                         ' the old one, so no update hits a row that is still waiting to be
