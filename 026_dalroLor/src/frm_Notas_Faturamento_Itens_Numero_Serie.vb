@@ -261,7 +261,7 @@ Public Class frm_Notas_Faturamento_Itens_Numero_Serie
                 End If
             End If
 
-            ExcluirNumeroSerieRegistroArmamento()
+            If IsNumeric(lbl_ID.Text) Then ExcluirNumeroSerieRegistroArmamento()
             Call Carrega_Grid_Itens()
             Call Novo(2)
 
@@ -325,7 +325,8 @@ Public Class frm_Notas_Faturamento_Itens_Numero_Serie
             End If
 
             Dim lista As List(Of NotaFiscalItemNumeroSerie) = _faturamentoServicoBusca.ObterItensNotaFaturamentoPorNumeroSerie().Where(Function(x) x.DescricaoNumeroSerie = txt_Serie.Text.Trim()).ToList()
-            If lista.Count > 0 Then
+            Dim registrosProprios As Integer = If(IsNumeric(lbl_ID.Text) AndAlso TbSerie.State = 1 AndAlso TbSerie.Fields("DS_NR_SERIE").Value.ToString() = txt_Serie.Text.Trim(), 1, 0)
+            If lista.Count > registrosProprios Then
 
                 Dim mensagemErro As String = "Esse número de série já está sendo utilizado!" & vbNewLine
 
@@ -388,12 +389,15 @@ Public Class frm_Notas_Faturamento_Itens_Numero_Serie
 
                 .Update()
 
-                InserirNumeroSerieRegistroArmamento()
+                If _ehArmamento Then InserirNumeroSerieRegistroArmamento()
 
                 If X_Atualiza_OBS_Serie_Item = True Then
                     Dim Novas_OBS As String = ""
                     If frm_Chamou <> "frm_Notas_Faturamento" Then
                         Novas_OBS = frm_Notas_Faturamento_Itens.txt_OBS.Text
+                    Else
+                        Novas_OBS = Convert.ToString(Busca_Valor_Parametros("SELECT DS_INFO_ADICIONAL_NFE FROM DBO.TBL_NOTAS_FATURAMENTO_ITENS WHERE CD_LANCAMENTO = ? AND CD_ITEM = ?",
+                                                                            CLng(itemNota.CodigoLancamento), CLng(itemNota.CodigoItem)))
                     End If
                     If Trim(Novas_OBS) = "" Then
                         Novas_OBS = "Série Nr.: " & .Fields("DS_NR_SERIE").Value
@@ -422,7 +426,7 @@ Public Class frm_Notas_Faturamento_Itens_Numero_Serie
                             End If
                         Else
                             frm_Notas_Faturamento_Itens.txt_OBS.Text = Novas_OBS
-                            ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO_ITENS SET DS_INFO_ADICIONAL_NFE = '" & Novas_OBS.Replace("'", "''") & "' WHERE (CD_LANCAMENTO = " & CLng(frm_Notas_Faturamento_Itens.ed_Lancamento.Text) & ") AND (CD_ITEM = " & CLng(frm_Notas_Faturamento_Itens.ed_Item.Text) & ")")
+                            ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO_ITENS SET DS_INFO_ADICIONAL_NFE = '" & Novas_OBS.Replace("'", "''") & "' WHERE (CD_LANCAMENTO = " & itemNota.CodigoLancamento & ") AND (CD_ITEM = " & itemNota.CodigoItem & ")")
                         End If
                     End If
                 End If
@@ -675,7 +679,7 @@ Public Class frm_Notas_Faturamento_Itens_Numero_Serie
                 .CursorLocation = 3
 
                 Comando_Sql = "SELECT * FROM DBO.TBL_NOTAS_FATURAMENTO_ITENS_NUMEROS_SERIE WHERE (CD_LANCAMENTO = " & CLng(ed_Lancamento.Text) &
-                         ") AND (CD_ITEM_NF = " & CLng(frm_Notas_Faturamento_Itens.ed_Item.Text) & ") ORDER BY CD_ITEM"
+                         ") AND (CD_ITEM_NF = " & CLng(ed_Item.Text) & ") ORDER BY CD_ITEM"
 
                 Call Abrir_RecordSet(Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, TbAtualiza, Comando_Sql)
 
@@ -687,7 +691,7 @@ Public Class frm_Notas_Faturamento_Itens_Numero_Serie
                     .MoveFirst()
                     Do While Not .EOF
                         ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO_ITENS_NUMEROS_SERIE SET CD_ITEM = " & contador &
-                                                    " WHERE (CD_LANCAMENTO = " & CLng(ed_Lancamento.Text) & ") AND (CD_ITEM = " & .Fields("CD_ITEM").Value & ")")
+                                                    " WHERE (CD_LANCAMENTO = " & CLng(ed_Lancamento.Text) & ") AND (CD_ITEM_NF = " & CLng(ed_Item.Text) & ") AND (CD_ITEM = " & .Fields("CD_ITEM").Value & ")")
                         contador += 1
 
                         .MoveNext()
@@ -1126,7 +1130,7 @@ Public Class frm_Notas_Faturamento_Itens_Numero_Serie
 
             ParametrosPesquisa.tabelaPesquisa = "TBL_NOTAS_EMITIDAS"
 
-            Dim codigoAlmoxarifado As String = frm_Notas_Faturamento_Itens.txt_Almoxarifado.Text
+            Dim codigoAlmoxarifado As String = If(frm_Chamou = "frm_Notas_Faturamento", CStr(itemNota.CodigoAlmoxarifado.Value), frm_Notas_Faturamento_Itens.txt_Almoxarifado.Text)
             ParametrosPesquisa.sqlPesquisa = _estoqueRepositorio.ObterQueryEstoqueNumeroSerieArmamento(CInt(ed_Produto.Text), codigoAlmoxarifado, CInt(Codigo_Empresa), CInt(Codigo_Filial), Nothing)
 
             Dim pesquisa As New frmPesquisaPadraoPraticagem(ParametrosPesquisa, 0)
