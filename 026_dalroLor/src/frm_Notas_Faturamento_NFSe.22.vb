@@ -327,7 +327,10 @@ Partial Public Class frm_Notas_Faturamento_NFSe
 
         Try
 
-            If e.KeyCode = Cd_Campo_Pesq Then btn_Tabela_Preco_Click(sender, e)
+            If e.KeyCode = Cd_Campo_Pesq Then
+                btn_Tabela_Preco_Click(sender, e)
+                Exit Sub
+            End If
 
             If e.Modifiers = System.Windows.Forms.Keys.Control Then Exit Sub
 
