@@ -20,7 +20,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
 
     ''' <summary>
     ''' Runs the situation query and then the batch query for the invoice in lbl_Cod. Every stop
-    ''' returns False, and any exception is swallowed into False. True only means no stop was hit,
+    ''' returns False, and any exception is reported and returns False. True only means no stop was hit,
     ''' because the results of the service calls are never inspected here.
     ''' </summary>
     Private Function Consulta_Situacao_Lote_NFSE_WS() As Boolean
