@@ -218,7 +218,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
     ''' X_Faturar_Automaticamente is reset on every show, so automatic billing only happens on the
     ''' quick-registration path below.
     ''' </summary>
-    Private Sub frm_Notas_Faturamento_NFSe_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+    Private Async Sub frm_Notas_Faturamento_NFSe_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         Try
             X_Faturar_Automaticamente = False
 
@@ -245,12 +245,12 @@ Partial Public Class frm_Notas_Faturamento_NFSe
                         ' The flag must be True before Documento_NFSE runs so that the call runs
                         ' in automatic billing mode.
                         X_Faturar_Automaticamente = True
-                        Call Documento_NFSE(False)
+                        Await Documento_NFSE(False)
                     End If
             End Select
 
         Catch ex As Exception
-            Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+            Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & NameOf(frm_Notas_Faturamento_NFSe_Shown), Me.Name, Nothing)
         End Try
     End Sub
     Private Sub frm_Notas_Faturamento_NFSe_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
