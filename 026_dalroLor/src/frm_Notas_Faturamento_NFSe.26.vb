@@ -1266,6 +1266,7 @@ Transmitir:
 
                                 If Not Obj_Nfes.WebService(servico, id, ex, True) Then
 
+                                    Loading_Fim(False)
                                     Exit Function
 
                                 Else
@@ -1431,6 +1432,7 @@ Transmitir:
 
                                                 Else
 
+                                                    Loading_Fim(False)
                                                     Exit Function
 
                                                 End If
@@ -1505,6 +1507,7 @@ Transmitir:
 
                                                         If Not IsDBNull(TbNotaFaturamento.Fields.Item("NR_PROTOCOLO_NFSE").Value) Then
                                                         Else
+                                                            Loading_Fim(False)
                                                             Exit Function
                                                         End If
 
@@ -1568,6 +1571,7 @@ Transmitir:
 
                                                         If Not IsDBNull(TbNotaFaturamento.Fields.Item("NR_PROTOCOLO_NFSE").Value) Then
                                                         Else
+                                                            Loading_Fim(False)
                                                             Exit Function
                                                         End If
 
@@ -1669,6 +1673,7 @@ Transmitir:
 
                                         If Not IsDBNull(TbNotaFaturamento.Fields.Item("NR_PROTOCOLO_NFSE").Value) Then
                                         Else
+                                            Loading_Fim(False)
                                             Exit Function
                                         End If
 
