@@ -1,0 +1,53 @@
+Imports dalroLor
+
+''' <summary>
+''' The service invoice screen (frm_Notas_Faturamento_NFSe), as a user drives it, against a schema of this test in the
+''' PostgreSQL test database (SQL Server's dialect translated: DBO., WITH (NOLOCK)). Each message box is answered by
+''' closing it, which is no "No".
+''' </summary>
+Public Class Notas_Faturamento_NFSe_Fechamento_Tests
+
+    Private Const Esquema As String = "i77g4_teste"
+
+    ''' <summary>Runs Acao on a connection to this test's schema, which is dropped after.</summary>
+    Private Shared Function Com_Banco(Acao As Action) As List(Of String)
+        Return Tela_Teste.Executar(
+            Sub()
+                Tela_Teste.Principal_Sem_Login()
+                ConexaoBd.CnBanco = New ADODB.Connection
+                ConexaoBd.CnBanco.Open(Tela_Teste.Conexao())
+                Tela_Teste.Traduzir_Comandos(ConexaoBd.CnBanco, Function(Sql) Replace(Replace(Sql, " WITH (NOLOCK)", ""), "DBO.", "", Compare:=CompareMethod.Text))
+                Try
+                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS " & Esquema & " CASCADE")
+                    ConexaoBd.CnBanco.Execute("CREATE SCHEMA " & Esquema)
+                    ConexaoBd.CnBanco.Execute("SET search_path TO " & Esquema)
+                    Variaveis.Codigo_Empresa = 1
+                    Variaveis.Codigo_Filial = 1
+                    Variaveis.Codigo_Usuario = 1
+                    Acao()
+                Finally
+                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS " & Esquema & " CASCADE")
+                    ConexaoBd.CnBanco.Close()
+                    Tela_Teste.Definir_Principal(Nothing)
+                End Try
+            End Sub)
+    End Function
+
+    ''' <summary>
+    ''' A user closes the screen and answers the save prompt with Cancel: the close is cancelled, so the screen and
+    ''' its edits stay.
+    ''' </summary>
+    <Fact>
+    Public Sub Cancelar_ao_fechar_mantem_a_tela()
+        Dim Fechamento As New FormClosingEventArgs(CloseReason.UserClosing, False)
+        Dim Mensagens = Com_Banco(
+            Sub()
+                Using Tela As New frm_Notas_Faturamento_NFSe
+                    Tela_Teste.Levantar(Tela, "OnFormClosing", Fechamento)
+                End Using
+            End Sub)
+        Assert.Contains("Deseja salvar as alterações ?", Mensagens)
+        Assert.True(Fechamento.Cancel)
+    End Sub
+
+End Class
