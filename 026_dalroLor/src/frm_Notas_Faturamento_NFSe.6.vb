@@ -188,6 +188,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
             Else
                 ' Nothing was saved yet, so confirming only discards the entry being typed.
                 If MsgBox("Cancelar Cadastro?", vbQuestion + vbYesNo + vbDefaultButton2, My.Application.Info.Title) = vbNo Then
+                    frm_Principal.st_Status.Text = "Pronto."
                     Exit Sub
                 End If
 
