@@ -257,7 +257,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
 						Application.DoEvents()
 						RFiscal = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "CD_SUBGRUPO", "TBL_MATERIAIS", "CD_MATERIAL = " & dgv_Detalhamento.Rows(i).Cells("CD_MATERIAL").Value, "", "")
 						Application.DoEvents()
-						Consulta_SQL = "SELECT * FROM DBO.TBL_MATERIAIS_SUBGRUPO_REGRAS_VENDA WHERE CD_SUBGRUPO_ITEM = " & SUBGRUPO & " AND CD_SUBGRUPO = " & RFiscal & " OR " & "CD_SUBGRUPO_ITEM = " & RFiscal & " AND CD_SUBGRUPO = " & SUBGRUPO
+						Consulta_SQL = "SELECT * FROM DBO.TBL_MATERIAIS_SUBGRUPO_REGRAS_VENDA WHERE CD_SUBGRUPO_ITEM = " & CodigoOuNulo(SUBGRUPO) & " AND CD_SUBGRUPO = " & CodigoOuNulo(RFiscal) & " OR " & "CD_SUBGRUPO_ITEM = " & CodigoOuNulo(RFiscal) & " AND CD_SUBGRUPO = " & CodigoOuNulo(SUBGRUPO)
 						Call Procedures.Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbCliente, Consulta_SQL)
 						Consulta_SQL = String.Empty
 						If .RecordCount > 0 Then

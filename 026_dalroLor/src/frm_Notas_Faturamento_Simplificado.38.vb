@@ -82,7 +82,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                         If .RecordCount > 0 Then
                             ' This is the only place the subgroup is set. The subgroup step
                             ' depends on this query having run.
-                            CD_SubGrupo = .Fields("CD_SUBGRUPO").Value
+                            CD_SubGrupo = .Fields("CD_SUBGRUPO").Value & ""
 
                             If Impostos_Produtos.UF = Ds_UF_Filial Then
                                 If IsNumeric(.Fields("CD_CME_DUF").Value) = True Then
@@ -106,7 +106,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
 
                         SQL = "SELECT CD_CME_DUF, CD_CME_FUF, DS_CME_DUF, DS_CME_FUF " & _
                               "FROM DBO.SEL_MATERIAIS_SUBGRUPO " & _
-                              "WHERE CD_SUBGRUPO = " & CD_SubGrupo
+                              "WHERE CD_SUBGRUPO = " & CodigoOuNulo(CD_SubGrupo)
 
                         Call Abrir_RecordSet(MethodBase.GetCurrentMethod.Name, Me.Name, 0, RecSel, SQL)
 

@@ -234,7 +234,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
-                X_SQL = "SELECT VL_MARGEM_MINIMA FROM DBO.TBL_MATERIAIS_SUBGRUPO WHERE CD_SUBGRUPO = " & X_Subgrupo
+                X_SQL = "SELECT VL_MARGEM_MINIMA FROM DBO.TBL_MATERIAIS_SUBGRUPO WHERE CD_SUBGRUPO = " & CodigoOuNulo(X_Subgrupo)
 
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Tb_Margem_Subgrupo, X_SQL)
                 X_SQL = ""
