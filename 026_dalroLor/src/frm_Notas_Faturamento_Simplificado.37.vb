@@ -390,8 +390,8 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                 'Buscar Margem ST
                 If Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "X_SITTRIBUTARIA", "TBL_CME", "CD_CME = " + Impostos_Produtos.Cod_CME, "", "") = True Then
 
-                    ' With method 1 and base 1, Cd_Tributacao 4 in the branch's own state reads
-                    ' the _SIMPLES margin column. Every other client reads the regular column.
+                    ' With method 1, whatever the base method, Cd_Tributacao 4 in the branch's own
+                    ' state reads the _SIMPLES margin column. Every other client reads the regular column.
                     If Nr_Metodo_Calculo_ST = 1 Then
                         If Nr_Metodo_Calculo_ST_Base = 1 Then
                             If Cd_Tributacao = 4 Then
@@ -410,22 +410,20 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                                 Impostos_Produtos.Aliquota_Margem_ST = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "NR_MARGEM_SITUACAO_TRIBUTARIA", "TBL_MATERIAIS", "CD_MATERIAL = " + Impostos_Produtos.Produto, "", "")
                             End If
                         Else
-                            If Nr_Metodo_Calculo_ST_Base = 1 Then
-                                If Cd_Tributacao = 4 Then
-                                    If Impostos_Produtos.UF = Ds_UF_Filial Then
-                                        Application.DoEvents()
-                                        '
-                                        Impostos_Produtos.Aliquota_Margem_ST = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "NR_MARGEM_SITUACAO_TRIBUTARIA_SIMPLES", "TBL_MATERIAIS", "CD_MATERIAL = " + Impostos_Produtos.Produto, "", "")
-                                    Else
-                                        Application.DoEvents()
-                                        '
-                                        Impostos_Produtos.Aliquota_Margem_ST = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "NR_MARGEM_SITUACAO_TRIBUTARIA", "TBL_MATERIAIS", "CD_MATERIAL = " + Impostos_Produtos.Produto, "", "")
-                                    End If
+                            If Cd_Tributacao = 4 Then
+                                If Impostos_Produtos.UF = Ds_UF_Filial Then
+                                    Application.DoEvents()
+                                    '
+                                    Impostos_Produtos.Aliquota_Margem_ST = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "NR_MARGEM_SITUACAO_TRIBUTARIA_SIMPLES", "TBL_MATERIAIS", "CD_MATERIAL = " + Impostos_Produtos.Produto, "", "")
                                 Else
                                     Application.DoEvents()
                                     '
                                     Impostos_Produtos.Aliquota_Margem_ST = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "NR_MARGEM_SITUACAO_TRIBUTARIA", "TBL_MATERIAIS", "CD_MATERIAL = " + Impostos_Produtos.Produto, "", "")
                                 End If
+                            Else
+                                Application.DoEvents()
+                                '
+                                Impostos_Produtos.Aliquota_Margem_ST = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "NR_MARGEM_SITUACAO_TRIBUTARIA", "TBL_MATERIAIS", "CD_MATERIAL = " + Impostos_Produtos.Produto, "", "")
                             End If
                         End If
                     Else
