@@ -536,7 +536,11 @@ Partial Public Class frm_Notas_Faturamento_Servicos
 
                 ' Reads only the first row. If the entry has no matching row, reading a field at
                 ' EOF raises an ADO error, and the handler then returns an empty string.
-                Busca_UF_Cliente = .Fields("DS_UF").Value
+                Try
+                    Busca_UF_Cliente = .Fields("DS_UF").Value
+                Finally
+                    .Close()
+                End Try
 
             End With
 
