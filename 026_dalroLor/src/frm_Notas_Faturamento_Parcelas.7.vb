@@ -226,7 +226,7 @@ Partial Public Class frm_Notas_Faturamento_Parcelas
                                         Vl_Total = Vl_Total - Vl_Percent_Parcela
                                         Vl_Percent_Parcela = Format(Vl_Total / (Rs_SQL_01.RecordCount - 1), "0.000")
 
-                                        Vl_Percent_Parcela = Strings.Left(Vl_Percent_Parcela, InStr(1, Format(Vl_Percent_Parcela, "0.00"), ",") + 2)
+                                        Vl_Percent_Parcela = Strings.Left(Format(Vl_Percent_Parcela, "0.000"), InStr(1, Format(Vl_Percent_Parcela, "0.000"), ",") + 2)
                                         Vl_Percent_Parcela_Resto = Format(Vl_Total - (Vl_Percent_Parcela * (Rs_SQL_01.RecordCount - 1)), "0.000")
                                         Vl_Percent_Parcela_Resto = Int(Vl_Percent_Parcela_Resto * 100)
                                     End If
