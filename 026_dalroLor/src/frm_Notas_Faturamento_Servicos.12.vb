@@ -267,10 +267,10 @@ Sair:
                         DadosResultadoCondicaoEspecial = Funcoes.BuscarCondicaoEspecial(clienteEntidadeId, formaPagamentoId, Convert.ToInt32(txt_Servico.Text))
                         If DadosResultadoCondicaoEspecial IsNot Nothing Then
                             txt_PrDesconto.Text = DadosResultadoCondicaoEspecial.PR_DESCONTO
-                            txt_VlDesconto.Text = CDbl(txt_VlUnitario.Text) * CDbl(txt_NrQuantidade.Text) * CDbl(DadosResultadoCondicaoEspecial.PR_DESCONTO) / 100
                             If DadosResultadoCondicaoEspecial.VL_VENDA > 0 Then
                                 txt_VlUnitario.Text = DadosResultadoCondicaoEspecial.VL_VENDA
                             End If
+                            txt_VlDesconto.Text = CDbl(txt_VlUnitario.Text) * CDbl(txt_NrQuantidade.Text) * CDbl(DadosResultadoCondicaoEspecial.PR_DESCONTO) / 100
 
                             RepositorioBaseEmpresarial.ObterInstancia.ExecutarComando(String.Format("UPDATE TBL_NOTAS_FATURAMENTO SET VL_DESCONTO_SERVICOS = VL_DESCONTO_SERVICOS + {0} WHERE CD_LANCAMENTO = {1}", txt_VlDesconto.Text.Replace(".", "").Replace(",", "."), lancamentoId))
                             GravarMD5(String.Format("CD_LANCAMENTO = {0}", lancamentoId), "TBL_NOTAS_FATURAMENTO", "")
