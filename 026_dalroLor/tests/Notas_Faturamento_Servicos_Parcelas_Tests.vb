@@ -7,7 +7,7 @@ Imports dalroLor
 ''' <summary>
 ''' The service items of an invoice (frm_Notas_Faturamento_Servicos) and its instalments (frm_Notas_Faturamento_Parcelas),
 ''' as a user drives them, against a schema of this test in the PostgreSQL test database (SQL Server's dialect
-''' translated: DBO., WITH (NOLOCK), ISNULL, the ABNT rounding function).
+''' translated: DBO., WITH (NOLOCK), ISNULL, + joining text, the ABNT rounding function).
 ''' </summary>
 Public Class Notas_Faturamento_Servicos_Parcelas_Tests
 
@@ -23,7 +23,8 @@ Public Class Notas_Faturamento_Servicos_Parcelas_Tests
                 ConexaoBd.CnBanco = New ADODB.Connection
                 ConexaoBd.CnBanco.Open(Tela_Teste.Conexao())
                 Tela_Teste.Traduzir_Comandos(ConexaoBd.CnBanco,
-                    Function(Sql) Regex.Replace(Regex.Replace(Replace(Sql, " WITH (NOLOCK)", ""), "\bDBO\.", "", RegexOptions.IgnoreCase), "\bISNULL\(", "COALESCE(", RegexOptions.IgnoreCase))
+                    Function(Sql) Regex.Replace(Regex.Replace(Replace(Replace(Replace(Sql, " WITH (NOLOCK)", ""), "';' + ", "';' || "), " + ';'", " || ';'"),
+                                                              "\bDBO\.", "", RegexOptions.IgnoreCase), "\bISNULL\(", "COALESCE(", RegexOptions.IgnoreCase))
                 Try
                     ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS " & Esquema & " CASCADE")
                     ConexaoBd.CnBanco.Execute("CREATE SCHEMA " & Esquema)
@@ -129,6 +130,34 @@ Public Class Notas_Faturamento_Servicos_Parcelas_Tests
             End Sub)
         Assert.Empty(Mensagens)
         Assert.Equal(0D, Decimal.Parse(Percentual, New CultureInfo("pt-BR")))
+    End Sub
+
+    ''' <summary>
+    ''' In branch 5, a new service item takes the client's salesperson only where the salesperson's branch list names
+    ''' branch 5 as a whole code: the one of branches 3 and 51 is not taken, the one of branches 3 and 5 is.
+    ''' </summary>
+    <Fact>
+    Public Sub Vendedor_do_cliente_so_vem_com_a_filial_inteira_na_lista_de_acesso()
+        Dim Vendedores As New List(Of String)
+        Dim Mensagens = Com_Banco("CREATE TABLE TBL_ENTIDADES (CD_ENTIDADE INT, CD_VENDEDOR INT, DS_ENTIDADE VARCHAR(60), DS_FILIAIS_ACESSO VARCHAR(60)); " &
+                                  "INSERT INTO TBL_ENTIDADES VALUES (200, 7, 'CLIENTE A', NULL), (201, 8, 'CLIENTE B', NULL), " &
+                                  "(7, NULL, 'VENDEDOR DAS FILIAIS 3 E 51', '3;51'), (8, NULL, 'VENDEDOR DAS FILIAIS 3 E 5', '3;5')",
+            Sub()
+                Variaveis.Codigo_Filial = 5
+                Using Tela As New frm_Notas_Faturamento_Servicos
+                    Tela.CreateControl()
+                    Dim Cabecalho = GetType(frm_Notas_Faturamento_Servicos).GetField("Dados_Cabecalho", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(Tela)
+                    Dim Buscar = GetType(frm_Notas_Faturamento_Servicos).GetMethod("Get_Vendedor_Cliente", BindingFlags.Instance Or BindingFlags.NonPublic)
+                    For Each Cliente In {"200", "201"}
+                        Achar(Of TextBox)(Tela, "txt_Vendedor").Text = ""
+                        CType(Cabecalho, Dados_Cabecalho).Cod_Entidade.Text = Cliente
+                        Buscar.Invoke(Tela, Nothing)
+                        Vendedores.Add(Achar(Of TextBox)(Tela, "txt_Vendedor").Text)
+                    Next
+                End Using
+            End Sub)
+        Assert.Empty(Mensagens)
+        Assert.Equal({"", "8"}, Vendedores.ToArray())
     End Sub
 
 End Class
