@@ -87,9 +87,10 @@ Partial Public Class frm_Notas_Faturamento
                 ' as False in the test below, so no electronic cancellation is attempted.
                 integracao = If(codigoIbge.HasValue AndAlso integracao, True, If(_configuracaoNfse?.UtilizaApi = 5, True, integracao))
 
-                ' Electronic cancellation is only tried when the RPS label holds the successful
-                ' batch message; otherwise the method goes straight to the local cancellation.
-                If (integracao) AndAlso (lbl_RPS.ToString.IndexOf("LOTE NFS-e PROCESSADO COM SUCESSO") >= 0) Then
+                ' Electronic cancellation is only tried for a status 2 document whose RPS label holds
+                ' the successful batch message; otherwise the method goes straight to the local
+                ' cancellation.
+                If (integracao) AndAlso (lbl_RPS.ToString.IndexOf("LOTE NFS-e PROCESSADO COM SUCESSO") >= 0) AndAlso Documento_Status() = 2 Then
 
                     'verifica se já foi cancelada a NFS-e
                     frm_Principal.st_Status.Text = "Aguarde... Verificando Situação da NFS-e."
