@@ -129,7 +129,7 @@ Partial Public Class frm_Notas_Faturamento
                 Dim destinatarios As String() = infClientes.email.Replace(",", ";").Split(";")
                 For Each email In destinatarios
                     Dim usuario As New DocumentosEdoc.UsuarioEdoc() With {.Email = Trim(email), .Nome = infClientes.nome.Replace("-", "")}
-                    retorno = integracaoEDoc.PrepararArquivosEnvio(dadosIntegracao, codigoClienteEDoc, txt_Codigo.Text, Variaveis.Codigo_Filial, txt_Cliente.Text, usuario)
+                    retorno.Append(integracaoEDoc.PrepararArquivosEnvio(dadosIntegracao, codigoClienteEDoc, txt_Codigo.Text, Variaveis.Codigo_Filial, txt_Cliente.Text, usuario))
                 Next
 
                 If Not retorno.ToString.Contains(txt_Codigo.Text) Then

@@ -500,7 +500,7 @@ Partial Public Class frm_Outras_Notas
                     Dim usuario As New Mivorio.Empresarial.Servico.DocumentosEdoc.UsuarioEdoc
                     usuario.Email = Trim(item)
                     usuario.Nome = informacoesNota.nome.Replace("-", "")
-                    resultado = servicoEdoc.PrepararArquivosEnvio(dadosIntegracao, clienteEdoc, codigoLancamento, Variaveis.Codigo_Filial, codigoCliente, usuario, "", Nothing, "", "")
+                    resultado.Append(servicoEdoc.PrepararArquivosEnvio(dadosIntegracao, clienteEdoc, codigoLancamento, Variaveis.Codigo_Filial, codigoCliente, usuario, "", Nothing, "", ""))
                 Next
 
                 If Not resultado.ToString.Contains(codigoLancamento) Then

@@ -469,9 +469,9 @@ Partial Public Class frm_Outras_Notas_Dinamico
                     If Not IsDBNull(dgv_Nota.Rows(index).Cells("X_TRANSMITIR").Value) AndAlso
                         dgv_Nota.Rows(index).Cells("X_TRANSMITIR").Value = 1 Then
 
-                        resultado = EnviarDocumentosEdoc(dgv_Nota.Rows(index).Cells("CD_LANCAMENTO").Value,
+                        resultado.Append(EnviarDocumentosEdoc(dgv_Nota.Rows(index).Cells("CD_LANCAMENTO").Value,
                                                          dgv_Nota.Rows(index).Cells("CD_CLIENTE").Value,
-                                                         dadosIntegracao)
+                                                         dadosIntegracao))
 
                     End If
 
@@ -541,7 +541,7 @@ Partial Public Class frm_Outras_Notas_Dinamico
                     ' Hyphens are stripped from the recipient name before it is sent.
                     usuario.Nome = informacoesNota.nome.Replace("-", "")
 
-                    resultado = servicoEdoc.PrepararArquivosEnvio(dadosIntegracao, clienteEdoc, codigoLancamento, Variaveis.Codigo_Filial, codigoCliente, usuario, "", Nothing, "", "")
+                    resultado.Append(servicoEdoc.PrepararArquivosEnvio(dadosIntegracao, clienteEdoc, codigoLancamento, Variaveis.Codigo_Filial, codigoCliente, usuario, "", Nothing, "", ""))
 
                 Next
 
