@@ -226,6 +226,8 @@ Partial Public Class frm_Notas_Faturamento
 
                     MsgBox("Nenhuma Série de Nota Fiscal esta Vinculada para a Filial Atual.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                     Me.Close()
+                    Loading_Principal(False)
+                    Exit Sub
                 End If
 
                 Controla_Botoes(4)
