@@ -6,6 +6,8 @@ Imports Mivorio.Empresarial.Utilitarios.Enums.Faturamento
 Partial Public Class frm_Notas_Faturamento
     Inherits System.Windows.Forms.Form
 
+    Private X_Gerou_Parcelas_Duplicata As Boolean = False
+
 #Region "Formulário"
 
     Private Sub frm_Notas_Faturamento_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
@@ -872,6 +874,7 @@ Partial Public Class frm_Notas_Faturamento
             Variaveis.frm_Chamou = Me.Name & "_Duplicata"
             Centra_Pesquisa_Sem_Maximizar(frm_Configuracoes_Impressao)
             Gera_Parcelas_Duplicata()
+            If Not X_Gerou_Parcelas_Duplicata Then Exit Sub
             Variaveis.Ds_Formula_Relatorio = "{TMP_DUPLICATA.CD_LANCAMENTO} = " & CLng(lbl_Cod.Text) & " And " &
                                              "{TMP_DUPLICATA.CD_USUARIO} = " & CLng(Variaveis.Codigo_Usuario)
 
@@ -888,6 +891,7 @@ Partial Public Class frm_Notas_Faturamento
     ''' </summary>
     Private Sub Gera_Parcelas_Duplicata()
         Try
+            X_Gerou_Parcelas_Duplicata = True
             frm_Principal.st_Status.Text = "Aguarde... Limpando Tabelas Temporárias."
             Application.DoEvents()
 
@@ -918,6 +922,7 @@ Partial Public Class frm_Notas_Faturamento
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            X_Gerou_Parcelas_Duplicata = False
         End Try
     End Sub
 

@@ -1,6 +1,8 @@
 Partial Public Class frm_Notas_Faturamento_Simplificado
     Inherits System.Windows.Forms.Form
 
+    Private X_Gerou_Parcelas_Duplicata As Boolean = False
+
     ''' <summary>
     ''' The discount typed, as a percentage of the products total (the base the payment method's
     ''' suggested discount is applied to). With no products total the percentage is 0.
@@ -16,6 +18,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
     ''' </summary>
     Private Sub Gera_Parcelas_Duplicata()
         Try
+            X_Gerou_Parcelas_Duplicata = True
             Dim X_SQL As String
             Dim Rst_Recordset As New ADODB.Recordset
 
@@ -68,6 +71,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+            X_Gerou_Parcelas_Duplicata = False
         End Try
     End Sub
 
