@@ -104,7 +104,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
             ' Select below is never reached on this path, and the fallback layout is named either
             ' by the city code or by the provider name.
             If integracaoPE Then
-                Dim urlNfseRps = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "DS_LINK_IMPRESSAO_RPS_NFSE", "TBL_NOTAS_FATURAMENTO", $"CD_LANCAMENTO = {Cod_Lancamento_RPS} AND CD_EMPRESA = {Codigo_Empresa} AND CD_FILIAL = {Codigo_Filial}", "", "")
+                Dim urlNfseRps = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "DS_LINK_IMPRESSAO_RPS_NFSE", "TBL_NOTAS_FATURAMENTO", $"CD_LANCAMENTO = {If(Cod_Lancamento_RPS = "", "0", Cod_Lancamento_RPS)} AND CD_EMPRESA = {Codigo_Empresa} AND CD_FILIAL = {Codigo_Filial}", "", "")
                 If Not String.IsNullOrWhiteSpace(Trim(urlNfseRps)) Then
                     System.Diagnostics.Process.Start(urlNfseRps)
                 Else
@@ -184,7 +184,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
                     Case "CONSIST e.ISS"
                         ' With no stored link this exits the Select and nothing is printed. No
                         ' fallback layout is used for this provider.
-                        Dim urlNfseRps = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "DS_LINK_IMPRESSAO_RPS_NFSE", "TBL_NOTAS_FATURAMENTO", "CD_LANCAMENTO = " & Cod_Lancamento_RPS & " AND " &
+                        Dim urlNfseRps = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "DS_LINK_IMPRESSAO_RPS_NFSE", "TBL_NOTAS_FATURAMENTO", "CD_LANCAMENTO = " & If(Cod_Lancamento_RPS = "", "0", Cod_Lancamento_RPS) & " AND " &
                         "CD_EMPRESA = " & Codigo_Empresa & " AND " & "CD_FILIAL = " & Codigo_Filial, "", "")
                         If Trim(urlNfseRps) = "" Then
                             Exit Select
@@ -288,9 +288,9 @@ Partial Public Class frm_Notas_Faturamento_NFSe
                                 ' web-service URL with no separator. For example, a base ending in
                                 ' "/imprimir/" plus "A1B2" gives ".../imprimir/A1B2", so the
                                 ' stored URL must carry its own trailing separator.
-                                ultimaParteLinkImpressao = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "DS_VERIFICACAO_NFSE", "TBL_NOTAS_FATURAMENTO", $"CD_LANCAMENTO = {Cod_Lancamento_RPS} AND CD_EMPRESA = {Codigo_Empresa} AND CD_FILIAL = {Codigo_Filial}", "", "")
+                                ultimaParteLinkImpressao = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "DS_VERIFICACAO_NFSE", "TBL_NOTAS_FATURAMENTO", $"CD_LANCAMENTO = {If(Cod_Lancamento_RPS = "", "0", Cod_Lancamento_RPS)} AND CD_EMPRESA = {Codigo_Empresa} AND CD_FILIAL = {Codigo_Filial}", "", "")
                                 If String.IsNullOrEmpty(ultimaParteLinkImpressao) Then
-                                    ultimaParteLinkImpressao = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "NR_PROTOCOLO_NFSE", "TBL_NOTAS_FATURAMENTO", $"CD_LANCAMENTO = {Cod_Lancamento_RPS} AND CD_EMPRESA = {Codigo_Empresa} AND CD_FILIAL = {Codigo_Filial}", "", "")
+                                    ultimaParteLinkImpressao = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "NR_PROTOCOLO_NFSE", "TBL_NOTAS_FATURAMENTO", $"CD_LANCAMENTO = {If(Cod_Lancamento_RPS = "", "0", Cod_Lancamento_RPS)} AND CD_EMPRESA = {Codigo_Empresa} AND CD_FILIAL = {Codigo_Filial}", "", "")
                                 End If
                                 System.Diagnostics.Process.Start($"{urlWebService}{ultimaParteLinkImpressao}")
                                 Exit Sub
@@ -313,7 +313,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
                     Case "ISS ONLINE"
                         ' Same rule as CONSIST e.ISS: an empty link ends the Select without
                         ' printing.
-                        Dim urlNfseRps = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "DS_LINK_IMPRESSAO_RPS_NFSE", "TBL_NOTAS_FATURAMENTO", "CD_LANCAMENTO = " & Cod_Lancamento_RPS & " AND " &
+                        Dim urlNfseRps = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "DS_LINK_IMPRESSAO_RPS_NFSE", "TBL_NOTAS_FATURAMENTO", "CD_LANCAMENTO = " & If(Cod_Lancamento_RPS = "", "0", Cod_Lancamento_RPS) & " AND " &
                         "CD_EMPRESA = " & Codigo_Empresa & " AND " & "CD_FILIAL = " & Codigo_Filial, "", "")
                         If Trim(urlNfseRps) = "" Then
                             Exit Select
