@@ -235,25 +235,21 @@ Partial Public Module Procedures
 
                         Else
 
-                            If Mt_Calc_ST_Base = 1 Then
+                            If Cd_Tributacao = 4 Then
 
-                                If Cd_Tributacao = 4 Then
+                                If Impostos_Produtos.UF = Cod_UF_Filial Then
 
-                                    If Impostos_Produtos.UF = Cod_UF_Filial Then
-
-                                        Impostos_Produtos.Aliquota_Margem_ST = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod.Name, Form.Name, "NR_MARGEM_SITUACAO_TRIBUTARIA_SIMPLES", "TBL_MATERIAIS", "CD_MATERIAL = " & Impostos_Produtos.Produto)
-
-                                    Else
-
-                                        Impostos_Produtos.Aliquota_Margem_ST = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod.Name, Form.Name, "NR_MARGEM_SITUACAO_TRIBUTARIA", "TBL_MATERIAIS", "CD_MATERIAL = " & Impostos_Produtos.Produto)
-
-                                    End If
+                                    Impostos_Produtos.Aliquota_Margem_ST = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod.Name, Form.Name, "NR_MARGEM_SITUACAO_TRIBUTARIA_SIMPLES", "TBL_MATERIAIS", "CD_MATERIAL = " & Impostos_Produtos.Produto)
 
                                 Else
 
                                     Impostos_Produtos.Aliquota_Margem_ST = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod.Name, Form.Name, "NR_MARGEM_SITUACAO_TRIBUTARIA", "TBL_MATERIAIS", "CD_MATERIAL = " & Impostos_Produtos.Produto)
 
                                 End If
+
+                            Else
+
+                                Impostos_Produtos.Aliquota_Margem_ST = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod.Name, Form.Name, "NR_MARGEM_SITUACAO_TRIBUTARIA", "TBL_MATERIAIS", "CD_MATERIAL = " & Impostos_Produtos.Produto)
 
                             End If
 

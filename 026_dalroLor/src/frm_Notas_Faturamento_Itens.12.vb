@@ -140,7 +140,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
                 txt_PrMargem_ST.Text = 0
 
             Else
-                ' Under method 1 with base 1, tax regime 4 within the branch's state uses the
+                ' Under method 1, whatever the base, tax regime 4 within the branch's state uses the
                 ' Simples margin. The other regimes, or an interstate sale, use the normal product
                 ' margin. Any other method reads the margin set for the client's state.
                 If Nr_Metodo_Calculo_ST = 1 Then
@@ -161,22 +161,20 @@ Partial Public Class frm_Notas_Faturamento_Itens
                             txt_PrMargem_ST.Text = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Name, "NR_MARGEM_SITUACAO_TRIBUTARIA", "TBL_MATERIAIS", "CD_MATERIAL = " & txt_Produto.Text, "", "")
                         End If
                     Else
-                        If Nr_Metodo_Calculo_ST_Base = 1 Then
-                            If Cod_Tributacao = 4 Then
-                                If Ds_UF_Entidade = Ds_UF_Filial Then
-                                    st_Status.Text = "Aguarde... Pesquisando Margem ST Simples."
-                                    Application.DoEvents()
-                                    txt_PrMargem_ST.Text = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Name, "NR_MARGEM_SITUACAO_TRIBUTARIA_SIMPLES", "TBL_MATERIAIS", "CD_MATERIAL = " & txt_Produto.Text, "", "")
-                                Else
-                                    st_Status.Text = "Aguarde... Pesquisando Margem ST Normal."
-                                    Application.DoEvents()
-                                    txt_PrMargem_ST.Text = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Name, "NR_MARGEM_SITUACAO_TRIBUTARIA", "TBL_MATERIAIS", "CD_MATERIAL = " & txt_Produto.Text, "", "")
-                                End If
+                        If Cod_Tributacao = 4 Then
+                            If Ds_UF_Entidade = Ds_UF_Filial Then
+                                st_Status.Text = "Aguarde... Pesquisando Margem ST Simples."
+                                Application.DoEvents()
+                                txt_PrMargem_ST.Text = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Name, "NR_MARGEM_SITUACAO_TRIBUTARIA_SIMPLES", "TBL_MATERIAIS", "CD_MATERIAL = " & txt_Produto.Text, "", "")
                             Else
                                 st_Status.Text = "Aguarde... Pesquisando Margem ST Normal."
                                 Application.DoEvents()
                                 txt_PrMargem_ST.Text = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Name, "NR_MARGEM_SITUACAO_TRIBUTARIA", "TBL_MATERIAIS", "CD_MATERIAL = " & txt_Produto.Text, "", "")
                             End If
+                        Else
+                            st_Status.Text = "Aguarde... Pesquisando Margem ST Normal."
+                            Application.DoEvents()
+                            txt_PrMargem_ST.Text = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Name, "NR_MARGEM_SITUACAO_TRIBUTARIA", "TBL_MATERIAIS", "CD_MATERIAL = " & txt_Produto.Text, "", "")
                         End If
                     End If
                 Else

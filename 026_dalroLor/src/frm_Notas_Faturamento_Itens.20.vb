@@ -404,9 +404,9 @@ Partial Public Class frm_Notas_Faturamento_Itens
         ' the object keeps whatever margin it already had.
         If Busca_Campo_Tabela(MethodBase.GetCurrentMethod().Name, Me.Name, "X_SITTRIBUTARIA", "TBL_CME", "CD_CME = " & Impostos_Produtos.Cod_CME, "", "") = True Then
 
-            ' Method 1 reads the margin from the material itself. The Simples margin is used only
-            ' when the entity's CD_TRIBUTACAO is 4 and the item's state is the branch's state. If
-            ' the base setting is not 1, the margin is left unchanged.
+            ' Method 1 reads the margin from the material itself, whatever the base setting. The
+            ' Simples margin is used only when the entity's CD_TRIBUTACAO is 4 and the item's state
+            ' is the branch's state.
             If Nr_Metodo_Calculo_ST = 1 Then
                 If Nr_Metodo_Calculo_ST_Base = 1 Then
                     If Cd_TributacaoEntidade = 4 Then
@@ -427,7 +427,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
 
                         Impostos_Produtos.Aliquota_Margem_ST = Busca_Campo_Tabela(MethodBase.GetCurrentMethod().Name, Me.Name, "NR_MARGEM_SITUACAO_TRIBUTARIA", "TBL_MATERIAIS", "CD_MATERIAL = " & Impostos_Produtos.Produto, "", "")
                     End If
-                ElseIf Nr_Metodo_Calculo_ST_Base = 1 Then
+                Else
                     If Cd_TributacaoEntidade = 4 Then
                         If Impostos_Produtos.UF = Ds_UF_Filial Then
                             st_Status.Text = "Aguarde... Pesquisando Margem ST Simples."

@@ -169,22 +169,20 @@ Partial Public Class frm_Outras_Notas_Itens
 
                         End If
                     Else
-                        If Nr_Metodo_Calculo_ST_Base = 1 Then
-                            If X_Tributacao = 4 Then
-                                If Ds_UF_Entidade = Ds_UF_Filial Then
-                                    st_Status.Text = "Aguarde... Pesquisando Margem ST Simples."
-                                    Application.DoEvents()
-                                    txt_PrMargem_ST.Text = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "NR_MARGEM_SITUACAO_TRIBUTARIA_SIMPLES", "TBL_MATERIAIS", "CD_MATERIAL = " & txt_Produto.Text, "", "")
-                                Else
-                                    st_Status.Text = "Aguarde... Pesquisando Margem ST Normal."
-                                    Application.DoEvents()
-                                    txt_PrMargem_ST.Text = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "NR_MARGEM_SITUACAO_TRIBUTARIA", "TBL_MATERIAIS", "CD_MATERIAL = " & txt_Produto.Text, "", "")
-                                End If
+                        If X_Tributacao = 4 Then
+                            If Ds_UF_Entidade = Ds_UF_Filial Then
+                                st_Status.Text = "Aguarde... Pesquisando Margem ST Simples."
+                                Application.DoEvents()
+                                txt_PrMargem_ST.Text = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "NR_MARGEM_SITUACAO_TRIBUTARIA_SIMPLES", "TBL_MATERIAIS", "CD_MATERIAL = " & txt_Produto.Text, "", "")
                             Else
                                 st_Status.Text = "Aguarde... Pesquisando Margem ST Normal."
                                 Application.DoEvents()
                                 txt_PrMargem_ST.Text = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "NR_MARGEM_SITUACAO_TRIBUTARIA", "TBL_MATERIAIS", "CD_MATERIAL = " & txt_Produto.Text, "", "")
                             End If
+                        Else
+                            st_Status.Text = "Aguarde... Pesquisando Margem ST Normal."
+                            Application.DoEvents()
+                            txt_PrMargem_ST.Text = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "NR_MARGEM_SITUACAO_TRIBUTARIA", "TBL_MATERIAIS", "CD_MATERIAL = " & txt_Produto.Text, "", "")
                         End If
                     End If
                 Else
