@@ -108,11 +108,11 @@ Partial Public Module Funcoes
                             .ActiveConnection = ConexaoBd.CnBanco
                             .CursorLocation = ADODB.CursorLocationEnum.adUseClient
                         End With
-                        XSQL = "SELECT DS_GRUPO_EMBARQUE, NR_CLASSE_RISCO, NR_ONU FROM DBO.TBL_MATERIAIS_SUBGRUPO WHERE CD_SUBGRUPO = " & Literal_Codigo_Sql(XCODIGO_SUBGRUPO)
+                        XSQL = "SELECT DS_GRUPO_EMBARQUE, NR_CLASSE_RISCO, NR_ONU FROM DBO.TBL_MATERIAIS_SUBGRUPO WHERE CD_SUBGRUPO = " & Literal_Codigo_Sql(If(XCODIGO_SUBGRUPO = "", "0", XCODIGO_SUBGRUPO))
                         Procedures.Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod().Name, Formulario.Name, 0, rst_Produto_Grupo_Embarque, XSQL)
                         XSQL = ""
                         With rst_Produto_Grupo_Embarque
-                            If Not txt_OBS_Produto Is Nothing AndAlso txt_OBS_Produto.Text.IndexOf("Grupo Embarque. ") < 0 Then
+                            If Not txt_OBS_Produto Is Nothing AndAlso txt_OBS_Produto.Text.IndexOf("Grupo Embarque. ") < 0 AndAlso .RecordCount > 0 Then
                                 'OBSERVAÇÃO
                                 If Not IsDBNull(.Fields("DS_GRUPO_EMBARQUE").Value) Then
                                     txt_OBS_Produto.Text = txt_OBS_Produto.Text & "Grupo Embarque. " & .Fields("DS_GRUPO_EMBARQUE").Value & " "

@@ -300,7 +300,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
                 .CursorLocation = CursorLocationEnum.adUseClient
 
                 Dim Ds_SQL As String
-                Ds_SQL = "SELECT VL_MARGEM_MINIMA FROM DBO.TBL_MATERIAIS_SUBGRUPO WHERE CD_SUBGRUPO = " & CD_SubGrupo
+                Ds_SQL = "SELECT VL_MARGEM_MINIMA FROM DBO.TBL_MATERIAIS_SUBGRUPO WHERE CD_SUBGRUPO = " & Val(CD_SubGrupo)
 
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Name, 0, rcdVerificaSubGrupoMargemVenda_Aux, Ds_SQL)
                 Ds_SQL = String.Empty

@@ -121,21 +121,23 @@ Partial Public Class frm_Outras_Notas_Itens
                             .CursorLocation = CursorLocationEnum.adUseClient
                         End With
 
-                        Sql = "SELECT DS_GRUPO_EMBARQUE, NR_CLASSE_RISCO, NR_ONU FROM DBO.TBL_MATERIAIS_SUBGRUPO WHERE CD_SUBGRUPO = " & Cd_SubGrupo
+                        Sql = "SELECT DS_GRUPO_EMBARQUE, NR_CLASSE_RISCO, NR_ONU FROM DBO.TBL_MATERIAIS_SUBGRUPO WHERE CD_SUBGRUPO = " & Val(Cd_SubGrupo)
                         Abrir_RecordSet(GetCurrentMethod.Name, Me.Name, 0, rs_SubGrupo, Sql)
 
                         Sql = String.Empty
                         With rs_SubGrupo
-                            If Not IsDBNull(.Fields("DS_GRUPO_EMBARQUE").Value) Then
-                                txt_OBS.Text = txt_OBS.Text & "Grupo Embarque. " & .Fields("DS_GRUPO_EMBARQUE").Value & " "
-                            End If
+                            If .RecordCount > 0 Then
+                                If Not IsDBNull(.Fields("DS_GRUPO_EMBARQUE").Value) Then
+                                    txt_OBS.Text = txt_OBS.Text & "Grupo Embarque. " & .Fields("DS_GRUPO_EMBARQUE").Value & " "
+                                End If
 
-                            If Not IsDBNull(.Fields("NR_CLASSE_RISCO").Value) Then
-                                txt_OBS.Text = txt_OBS.Text & "Classe Risco: " & .Fields("NR_CLASSE_RISCO").Value & " "
-                            End If
+                                If Not IsDBNull(.Fields("NR_CLASSE_RISCO").Value) Then
+                                    txt_OBS.Text = txt_OBS.Text & "Classe Risco: " & .Fields("NR_CLASSE_RISCO").Value & " "
+                                End If
 
-                            If Not IsDBNull(.Fields("NR_ONU").Value) Then
-                                txt_OBS.Text = txt_OBS.Text & "ONU: " & .Fields("NR_ONU").Value & " "
+                                If Not IsDBNull(.Fields("NR_ONU").Value) Then
+                                    txt_OBS.Text = txt_OBS.Text & "ONU: " & .Fields("NR_ONU").Value & " "
+                                End If
                             End If
                         End With
                         rs_SubGrupo.Close()

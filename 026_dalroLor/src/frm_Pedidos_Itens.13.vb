@@ -81,7 +81,7 @@ Partial Public Class frm_Pedidos_Itens
                         Application.DoEvents()
                         If .State = 1 Then .Close()
                         ' Rules matching the product's subgroup are tried first.
-                        X_X = String.Format("SELECT * FROM DBO.TBL_ENTIDADES_VENDEDORES_COMISSOES WHERE CD_VENDEDOR = {0} AND CD_SUBGRUPO = {1}", CLng(txt_Vendedor.Text), X_Sub_Grupo)
+                        X_X = String.Format("SELECT * FROM DBO.TBL_ENTIDADES_VENDEDORES_COMISSOES WHERE CD_VENDEDOR = {0} AND CD_SUBGRUPO = {1}", CLng(txt_Vendedor.Text), Val(X_Sub_Grupo))
                         Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, RS_Comissoes, X_X)
                         X_X = ""
                         If .RecordCount > 0 Then
@@ -196,7 +196,7 @@ Partial Public Class frm_Pedidos_Itens
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
-                X_X = "SELECT VL_MARGEM_MINIMA FROM DBO.TBL_MATERIAIS_SUBGRUPO WHERE CD_SUBGRUPO = " & X_Codigo_Subgrupo
+                X_X = "SELECT VL_MARGEM_MINIMA FROM DBO.TBL_MATERIAIS_SUBGRUPO WHERE CD_SUBGRUPO = " & Val(X_Codigo_Subgrupo)
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, RS_Retorno_Subgrupo, X_X)
                 X_X = ""
                 If .RecordCount > 0 Then

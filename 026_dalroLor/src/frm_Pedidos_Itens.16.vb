@@ -267,21 +267,23 @@ Partial Public Class frm_Pedidos_Itens
                             .CursorLocation = ADODB.CursorLocationEnum.adUseClient
                             Mensagem = "SELECT DS_GRUPO_EMBARQUE, NR_CLASSE_RISCO, NR_ONU " _
                                            & "FROM DBO.TBL_MATERIAIS_SUBGRUPO " _
-                                           & "WHERE CD_SUBGRUPO = " & Cd_Subgrupo
+                                           & "WHERE CD_SUBGRUPO = " & Val(Cd_Subgrupo)
 
                             Call Procedures.Abrir_RecordSet(Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, rsSubGrupo, Mensagem)
                             Mensagem = String.Empty
 
-                            If Not IsDBNull(.Fields("DS_GRUPO_EMBARQUE").Value) Then
-                                txt_OBS.Text = txt_OBS.Text & "Grupo Embarque. " & .Fields("DS_GRUPO_EMBARQUE").Value & " "
-                            End If
+                            If .RecordCount > 0 Then
+                                If Not IsDBNull(.Fields("DS_GRUPO_EMBARQUE").Value) Then
+                                    txt_OBS.Text = txt_OBS.Text & "Grupo Embarque. " & .Fields("DS_GRUPO_EMBARQUE").Value & " "
+                                End If
 
-                            If Not IsDBNull(.Fields("NR_CLASSE_RISCO").Value) Then
-                                txt_OBS.Text = txt_OBS.Text & "Classe Risco: " & .Fields("NR_CLASSE_RISCO").Value & " "
-                            End If
+                                If Not IsDBNull(.Fields("NR_CLASSE_RISCO").Value) Then
+                                    txt_OBS.Text = txt_OBS.Text & "Classe Risco: " & .Fields("NR_CLASSE_RISCO").Value & " "
+                                End If
 
-                            If Not IsDBNull(.Fields("NR_ONU").Value) Then
-                                txt_OBS.Text = txt_OBS.Text & "ONU: " & .Fields("NR_ONU").Value & " "
+                                If Not IsDBNull(.Fields("NR_ONU").Value) Then
+                                    txt_OBS.Text = txt_OBS.Text & "ONU: " & .Fields("NR_ONU").Value & " "
+                                End If
                             End If
 
                             rsSubGrupo.Close()

@@ -230,8 +230,8 @@ Partial Public Class frm_Pedidos_Rapido
                         ' AND binds tighter than OR, so a rule matches in either direction.
                         ' Example: subgroups 12 and 30 match a rule stored as (12,30) or as
                         ' (30,12).
-                        SQL = "SELECT * FROM DBO.TBL_MATERIAIS_SUBGRUPO_REGRAS_VENDA WHERE CD_SUBGRUPO_ITEM = " & CodSubGrupo_Material_Atual & " AND CD_SUBGRUPO = " & CodSubGrupo_Compara &
-                              " OR CD_SUBGRUPO_ITEM = " & CodSubGrupo_Compara & " AND CD_SUBGRUPO = " & CodSubGrupo_Material_Atual
+                        SQL = "SELECT * FROM DBO.TBL_MATERIAIS_SUBGRUPO_REGRAS_VENDA WHERE CD_SUBGRUPO_ITEM = " & Val(CodSubGrupo_Material_Atual) & " AND CD_SUBGRUPO = " & Val(CodSubGrupo_Compara) &
+                              " OR CD_SUBGRUPO_ITEM = " & Val(CodSubGrupo_Compara) & " AND CD_SUBGRUPO = " & Val(CodSubGrupo_Material_Atual)
                         Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbConsulta, SQL)
                         SQL = String.Empty
 

@@ -283,20 +283,22 @@ Partial Public Class frm_Pedidos_Rapido
                             .ActiveConnection = ConexaoBd.CnBanco
                             .CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
-                            Sql = "SELECT DS_GRUPO_EMBARQUE, NR_CLASSE_RISCO, NR_ONU FROM DBO.TBL_MATERIAIS_SUBGRUPO WHERE CD_SUBGRUPO = " & subGrupo
+                            Sql = "SELECT DS_GRUPO_EMBARQUE, NR_CLASSE_RISCO, NR_ONU FROM DBO.TBL_MATERIAIS_SUBGRUPO WHERE CD_SUBGRUPO = " & Val(subGrupo)
                             Procedures.Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rsGrupoEmbarque, Sql)
                             Sql = String.Empty
 
-                            If IsDBNull(.Fields("DS_GRUPO_EMBARQUE").Value) = False Then
-                                txt_OBS_Produto.Text = txt_OBS_Produto.Text & "Grupo Embarque. " & .Fields("DS_GRUPO_EMBARQUE").Value & " "
-                            End If
+                            If .RecordCount > 0 Then
+                                If IsDBNull(.Fields("DS_GRUPO_EMBARQUE").Value) = False Then
+                                    txt_OBS_Produto.Text = txt_OBS_Produto.Text & "Grupo Embarque. " & .Fields("DS_GRUPO_EMBARQUE").Value & " "
+                                End If
 
-                            If IsDBNull(.Fields("NR_CLASSE_RISCO").Value) = False Then
-                                txt_OBS_Produto.Text = txt_OBS_Produto.Text & "Classe Risco: " & .Fields("NR_CLASSE_RISCO").Value & " "
-                            End If
+                                If IsDBNull(.Fields("NR_CLASSE_RISCO").Value) = False Then
+                                    txt_OBS_Produto.Text = txt_OBS_Produto.Text & "Classe Risco: " & .Fields("NR_CLASSE_RISCO").Value & " "
+                                End If
 
-                            If IsDBNull(.Fields("NR_ONU").Value) = False Then
-                                txt_OBS_Produto.Text = txt_OBS_Produto.Text & "ONU: " & .Fields("NR_ONU").Value & " "
+                                If IsDBNull(.Fields("NR_ONU").Value) = False Then
+                                    txt_OBS_Produto.Text = txt_OBS_Produto.Text & "ONU: " & .Fields("NR_ONU").Value & " "
+                                End If
                             End If
 
                             rsGrupoEmbarque.Close()
