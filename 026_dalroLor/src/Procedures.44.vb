@@ -355,7 +355,7 @@ Partial Public Module Procedures
 
                         If .RecordCount > 0 Then
 
-                            Cd_Subgrupo = .Fields("CD_SUBGRUPO").Value
+                            Cd_Subgrupo = .Fields("CD_SUBGRUPO").Value & ""
 
                             If Impostos_Produtos.UF = UF_FL Then
 
@@ -395,7 +395,7 @@ Partial Public Module Procedures
 
                         End If
 
-                        Cmd = "SELECT CD_CME_DUF, CD_CME_FUF, DS_CME_DUF, DS_CME_FUF FROM DBO.SEL_MATERIAIS_SUBGRUPO WHERE CD_SUBGRUPO = " & Cd_Subgrupo
+                        Cmd = "SELECT CD_CME_DUF, CD_CME_FUF, DS_CME_DUF, DS_CME_FUF FROM DBO.SEL_MATERIAIS_SUBGRUPO WHERE CD_SUBGRUPO = " & Val(Cd_Subgrupo)
 
                         Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Form.Name, 0, Rst, Cmd)
 
