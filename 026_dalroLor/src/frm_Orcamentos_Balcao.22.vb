@@ -338,12 +338,10 @@ Partial Public Class frm_Orcamentos_Balcao
 
             If (Not condicaoEspecial Is Nothing) Then
                 txt_PrDesconto.Text = condicaoEspecial.PR_DESCONTO
-                ' The discount uses the unit price from before any VL_VENDA replacement. For
-                ' example, 20 × 3 units × 10% / 100 = 6.
-                txt_VlDesconto.Text = (CDbl(txt_VlUnitario.Text) * CDbl(txt_NrQuantidade.Text) * CDbl(condicaoEspecial.PR_DESCONTO)) / 100
                 If condicaoEspecial.VL_VENDA > 0 Then
                     txt_VlUnitario.Text = condicaoEspecial.VL_VENDA
                 End If
+                txt_VlDesconto.Text = (CDbl(txt_VlUnitario.Text) * CDbl(txt_NrQuantidade.Text) * CDbl(condicaoEspecial.PR_DESCONTO)) / 100
                 ' Writes straight to TBL_ORCAMENTOS instead of waiting for the item to be saved.
                 ' Each time this path runs, the discount is added to VL_DESCONTO_SERVICOS again.
                 ' The Replace calls turn a formatted "1.234,56" into "1234.56" for the SQL

@@ -333,15 +333,12 @@ Partial Public Class frm_Orcamentos_Servicos
                 If CondicaoEspecial IsNot Nothing Then
                     txt_PrDesconto.Text = CondicaoEspecial.PR_DESCONTO
 
-                    ' The discount is taken from the unit price before a special VL_VENDA replaces
-                    ' it. For example, 100 × 3 × 10 / 100 gives 30.
-                    txt_VlDesconto.Text = CDbl(txt_VlUnitario.Text) * CDbl(txt_NrQuantidade.Text) * CDbl(CondicaoEspecial.PR_DESCONTO) / 100
-
 
                     If CondicaoEspecial.VL_VENDA > 0 Then
                         txt_VlUnitario.Text = CondicaoEspecial.VL_VENDA
 
                     End If
+                    txt_VlDesconto.Text = CDbl(txt_VlUnitario.Text) * CDbl(txt_NrQuantidade.Text) * CDbl(CondicaoEspecial.PR_DESCONTO) / 100
 
                     ' Adds to the running total rather than replacing it, so every validation that
                     ' finds a special condition adds its discount again. The text is turned into
@@ -431,14 +428,11 @@ Partial Public Class frm_Orcamentos_Servicos
             If CondicaoEspecial IsNot Nothing Then
                 txt_PrDesconto.Text = CondicaoEspecial.PR_DESCONTO
 
-                ' As in validation, the discount is based on the price before the special VL_VENDA
-                ' applies.
-                txt_VlDesconto.Text = CDbl(txt_VlUnitario.Text) * CDbl(txt_NrQuantidade.Text) * CDbl(CondicaoEspecial.PR_DESCONTO) / 100
-
                 If CondicaoEspecial.VL_VENDA > 0 Then
                     txt_VlUnitario.Text = CondicaoEspecial.VL_VENDA
 
                 End If
+                txt_VlDesconto.Text = CDbl(txt_VlUnitario.Text) * CDbl(txt_NrQuantidade.Text) * CDbl(CondicaoEspecial.PR_DESCONTO) / 100
                 ' Additive, the same as in validation.
                 RepositorioBaseEmpresarial.ObterInstancia.ExecutarComando(String.Format("UPDATE TBL_ORCAMENTOS SET VL_DESCONTO_SERVICOS = VL_DESCONTO_SERVICOS + {0} WHERE CD_ORCAMENTO = {1}", txt_VlDesconto.Text.Replace(".", "").Replace(",", "."), Convert.ToInt32(frm_Orcamentos.txt_Codigo.Text)))
 
