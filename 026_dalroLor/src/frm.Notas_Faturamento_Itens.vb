@@ -97,7 +97,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
                             0, RecordAux, ComandoSQL)
             ComandoSQL = String.Empty
             If .RecordCount > 0 Then
-              Codigo_Subgrupo = .Fields("CD_SUBGRUPO").Value
+              Codigo_Subgrupo = .Fields("CD_SUBGRUPO").Value & ""
               If Impostos_Produtos.UF = Ds_UF_Filial Then
                 If IsNumeric(.Fields("CD_CME_DUF").Value) Then
                   Impostos_Produtos.Cod_CME = .Fields("CD_CME_DUF").Value
@@ -119,7 +119,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
               .Close()
             End If
             ComandoSQL = "SELECT CD_CME_DUF, CD_CME_FUF, DS_CME_DUF, DS_CME_FUF FROM DBO.SEL_MATERIAIS_SUBGRUPO " &
-                       "WHERE CD_SUBGRUPO = " & Codigo_Subgrupo
+                       "WHERE CD_SUBGRUPO = " & Val(Codigo_Subgrupo)
             Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, RecordAux, ComandoSQL)
             ComandoSQL = String.Empty
             If .RecordCount > 0 Then
