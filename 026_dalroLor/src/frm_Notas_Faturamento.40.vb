@@ -52,6 +52,10 @@ Partial Public Class frm_Notas_Faturamento
                 "CD_EMPRESA = " & Codigo_Empresa,
                 "",
                 "")
+                ' Without a tax id there is nothing to match by prefix, so no account is returned.
+                If _UsaContaMatriz AndAlso Trim(Cnpj_Cpf_Cliente) = "" Then
+                    Return ""
+                End If
                 frm_Principal.st_Status.Text = "Aguarde... Buscando Conta Contábil do Cliente."
                 Application.DoEvents()
                 With Rst_Conta
