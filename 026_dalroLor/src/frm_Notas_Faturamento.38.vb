@@ -15,7 +15,7 @@ Partial Public Class frm_Notas_Faturamento
     ''' </summary>
     Public Function Verifica_Forma_Pagamento(ByVal Cd_Forma_Pagamento As Long) As Boolean
         Dim Bx_Caixa As Boolean
-        Dim RegFormas As ADODB.Recordset
+        Dim RegFormas As ADODB.Recordset = Nothing
         Dim SQl As String
         Bx_Caixa = False
         Try
@@ -28,8 +28,8 @@ Partial Public Class frm_Notas_Faturamento
                 .ActiveConnection = CnBanco
                 .CursorLocation = 3
             End With
-            ' The lookup uses the payment code on screen, and Val makes non-numeric text 0.
-            SQl = "SELECT CD_TIPO_PAGAMENTO FROM DBO.TBL_FINANCEIRO_FORMAS_PAGAMENTO WHERE CD_FORMA_PAGAMENTO = " & Val(txt_FrPagto.Text)
+            ' The lookup uses the payment code passed in by the caller.
+            SQl = "SELECT CD_TIPO_PAGAMENTO FROM DBO.TBL_FINANCEIRO_FORMAS_PAGAMENTO WHERE CD_FORMA_PAGAMENTO = " & Cd_Forma_Pagamento
             Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, RegFormas, SQl)
             SQl = ""
             ' Reading a field when no row came back raises an error, which the Catch turns into
@@ -44,6 +44,7 @@ Partial Public Class frm_Notas_Faturamento
             frm_Principal.st_Status.Text = "Pronto."
             Return Bx_Caixa
         Catch ex As Exception
+            If RegFormas IsNot Nothing AndAlso RegFormas.State <> 0 Then RegFormas.Close()
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name(), Me.Name, Nothing)
             Return Bx_Caixa
         End Try
