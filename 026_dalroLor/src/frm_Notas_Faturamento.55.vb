@@ -233,7 +233,7 @@ Partial Public Class frm_Notas_Faturamento
                     MsgBox("Para a Forma de Pagamento Atual é Necessário Cadastrar os Cheques!" & vbNewLine & "Processo não Pode Continuar.", MsgBoxStyle.OkOnly Or MsgBoxStyle.Exclamation, My.Application.Info.Title)
                     Variaveis.frm_Nome = Me.Name
                     CentraMDIFilho(frm_Principal, frm_Financeiro_Cheques_Recebidos, 0)
-                ElseIf Valor_Cheques() <= NUMERO_ZERO Then
+                ElseIf Valor_Cheques() <= NUMERO_ZERO OrElse Math.Round(Valor_Cheques(), 2) < Math.Round(CDbl(ed_VlTotalNF.Text), 2) Then
                     MsgBox("Valores Do Cheques não Conferem com o Total da Nota Fiscal.", MsgBoxStyle.OkOnly Or MsgBoxStyle.Exclamation, My.Application.Info.Title)
                     Variaveis.frm_Nome = Me.Name
                     CentraMDIFilho(frm_Principal, frm_Financeiro_Cheques_Recebidos, 0)
