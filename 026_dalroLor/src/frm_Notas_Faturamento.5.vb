@@ -284,7 +284,7 @@ Partial Public Class frm_Notas_Faturamento
                         Case "CONSIST e.ISS"
 
                             ' When no link is stored, nothing is printed and no message is shown.
-                            Dim strLink As String = Busca_Campo_Tabela(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, "DS_LINK_IMPRESSAO_RPS_NFSE", "TBL_NOTAS_FATURAMENTO", "CD_LANCAMENTO = " & Cod_Lancamento_RPS & " AND CD_EMPRESA = " & Codigo_Empresa & " AND " & "CD_FILIAL = " & Codigo_Filial, "", "")
+                            Dim strLink As String = Busca_Campo_Tabela(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, "DS_LINK_IMPRESSAO_RPS_NFSE", "TBL_NOTAS_FATURAMENTO", "CD_LANCAMENTO = " & IIf(Cod_Lancamento_RPS = "", "0", Cod_Lancamento_RPS) & " AND CD_EMPRESA = " & Codigo_Empresa & " AND " & "CD_FILIAL = " & Codigo_Filial, "", "")
 
                             If Trim(strLink) = "" Then Exit Sub
 
@@ -371,9 +371,9 @@ Partial Public Class frm_Notas_Faturamento
                                 linkWebService = _filialRepositorio.ObterUrlWebServiceFilial(Codigo_Empresa, Codigo_Filial)
 
                                 If Not String.IsNullOrEmpty(linkWebService) Then
-                                    codigoVerificacao = Busca_Campo_Tabela(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, "DS_VERIFICACAO_NFSE", "TBL_NOTAS_FATURAMENTO", $"CD_LANCAMENTO = {Cod_Lancamento_RPS} AND CD_EMPRESA = {Codigo_Empresa} AND CD_FILIAL = {Codigo_Filial}", "", "")
+                                    codigoVerificacao = Busca_Campo_Tabela(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, "DS_VERIFICACAO_NFSE", "TBL_NOTAS_FATURAMENTO", $"CD_LANCAMENTO = {IIf(Cod_Lancamento_RPS = "", "0", Cod_Lancamento_RPS)} AND CD_EMPRESA = {Codigo_Empresa} AND CD_FILIAL = {Codigo_Filial}", "", "")
                                     If String.IsNullOrEmpty(codigoVerificacao) Then
-                                        codigoVerificacao = Busca_Campo_Tabela(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, "NR_PROTOCOLO_NFSE", "TBL_NOTAS_FATURAMENTO", $"CD_LANCAMENTO = {Cod_Lancamento_RPS} AND CD_EMPRESA = {Codigo_Empresa} AND CD_FILIAL = {Codigo_Filial}", "", "")
+                                        codigoVerificacao = Busca_Campo_Tabela(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, "NR_PROTOCOLO_NFSE", "TBL_NOTAS_FATURAMENTO", $"CD_LANCAMENTO = {IIf(Cod_Lancamento_RPS = "", "0", Cod_Lancamento_RPS)} AND CD_EMPRESA = {Codigo_Empresa} AND CD_FILIAL = {Codigo_Filial}", "", "")
                                     End If
 
                                     Process.Start($"{linkWebService}{codigoVerificacao}")
@@ -400,7 +400,7 @@ Partial Public Class frm_Notas_Faturamento
 
                         Case "ISS ONLINE"
 
-                            Dim strLink As String = Busca_Campo_Tabela(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, "DS_LINK_IMPRESSAO_RPS_NFSE", "TBL_NOTAS_FATURAMENTO", "CD_LANCAMENTO = " & Cod_Lancamento_RPS & " AND CD_EMPRESA = " & Codigo_Empresa & " AND " & "CD_FILIAL = " & Codigo_Filial, "", "")
+                            Dim strLink As String = Busca_Campo_Tabela(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, "DS_LINK_IMPRESSAO_RPS_NFSE", "TBL_NOTAS_FATURAMENTO", "CD_LANCAMENTO = " & IIf(Cod_Lancamento_RPS = "", "0", Cod_Lancamento_RPS) & " AND CD_EMPRESA = " & Codigo_Empresa & " AND " & "CD_FILIAL = " & Codigo_Filial, "", "")
 
                             ' With a blank link nothing is opened, and the Select ends with
                             ' nothing printed.
