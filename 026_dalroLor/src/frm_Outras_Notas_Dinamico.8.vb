@@ -279,12 +279,12 @@ Partial Public Class frm_Outras_Notas_Dinamico
                     Filtro = "(CD_NOTA > 0) AND (VL_TOTAL > 0) AND (CD_STATUS = 1 OR CD_STATUS = 2 AND CD_STATUS_NFE_RETORNO IS NULL OR CD_STATUS_NFE_RETORNO <> 100)"
                 End If
 
-                If IsDate(txt_DtEmissao_Final.Text) = True Then
+                If IsDate(txt_DtEmissao_Inicial.Text) And IsDate(txt_DtEmissao_Final.Text) Then
                     Filtro = Filtro & " AND " &
                              "(DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtEmissao_Inicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtEmissao_Final.Text), "yyyy-MM-dd") & "', 102))"
                 End If
 
-                If IsDate(txt_DtLancamento_Final.Text) = True Then
+                If IsDate(txt_DtLancamento_Inicial.Text) And IsDate(txt_DtLancamento_Final.Text) Then
                     ' The entry range runs from 00:00:00 of the first day to 23:59:59 of the last.
                     ' Rows entered any time on the last day are still included.
                     Filtro = Filtro & " AND " &
@@ -293,7 +293,7 @@ Partial Public Class frm_Outras_Notas_Dinamico
 
                 If IsNumeric(txt_NrInicial.Text) And IsNumeric(txt_NrFinal.Text) Then
                     Filtro = Filtro & " AND " &
-                             "(NR_DOCUMENTO BETWEEN " & txt_NrInicial.Text & " AND " & txt_NrFinal.Text & ")"
+                             "(NR_DOCUMENTO BETWEEN " & CDec(txt_NrInicial.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & " AND " & CDec(txt_NrFinal.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
                 End If
 
                 ' This comparison relies on Formata_Campos having set both value boxes to a number

@@ -37,10 +37,10 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
 
                 Dim Filtro_SQL As String = "(CD_LANCAMENTO > 0) AND (CD_STATUS = 1) AND (VL_TOTAL > 0)"
 
-                ' The date range is applied only when the final date is a valid date. Dates are
+                ' The date range is applied only when both dates are valid dates. Dates are
                 ' written as yyyy-MM-dd so the SQL text does not depend on the workstation
                 ' culture.
-                If IsDate(txt_DtEmissao_Final.Text) Then
+                If IsDate(txt_DtEmissao_Inicial.Text) And IsDate(txt_DtEmissao_Final.Text) Then
                     Filtro_SQL = Filtro_SQL & " AND (DT_EMISSAO BETWEEN " &
                                                     "CONVERT(DATETIME, '" & Format(CDate(txt_DtEmissao_Inicial.Text), "yyyy-MM-dd") & "', 102) AND " &
                                                     "CONVERT(DATETIME, '" & Format(CDate(txt_DtEmissao_Final.Text), "yyyy-MM-dd") & "', 102))"
