@@ -321,8 +321,9 @@ Partial Public Class frm_Outras_Notas_Dinamico
 
                             frm_Principal.st_Status.Text = "Aguarde... Buscando Mensagens."
                             Application.DoEvents()
-                            ' This table has no CD_USUARIO column and is not among the tables
-                            ' cleared above. Its rows are tied only to the note.
+                            ' The rows are written without CD_USUARIO, so the user cleanup above
+                            ' misses them: the note's earlier rows are cleared before the insert.
+                            Executar_Consulta("DELETE FROM DBO.TMP_NFE_DANFE_MENSAGENS_PADRAO WHERE (CD_LANCAMENTO = ?)", CLng(Cod_Lancamento_NF))
                             ConexaoBd.CnBanco.Execute("INSERT INTO DBO.TMP_NFE_DANFE_MENSAGENS_PADRAO(CD_LANCAMENTO, " & _
                                 "                                     DS_MENSAGEM) SELECT " & _
                                 "                                     CD_NOTA, " & _
