@@ -471,8 +471,8 @@ Partial Public Class frm_Clientes
 						" WHERE CD_ENTIDADE = " & txt_Vendedor.Text &
 						" AND X_VENDEDOR = 1" &
 						" AND (DS_FILIAIS_ACESSO IS NULL OR DS_FILIAIS_ACESSO = '" & Codigo_Filial & "'" &
-						" OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "%'" &
-						" OR DS_FILIAIS_ACESSO LIKE '%" & Codigo_Filial & ";%')" &
+						" OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & ";%'" &
+						" OR DS_FILIAIS_ACESSO LIKE '" & Codigo_Filial & ";%' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "')" &
 						Funcoes.Get_Filtro_Entidade_Filial(Me)
 					Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Name, 0, RecPesq, sSql)
 					sSql = String.Empty

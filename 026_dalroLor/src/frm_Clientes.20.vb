@@ -121,13 +121,13 @@ Partial Public Class frm_Clientes
                     .CursorLocation = CursorLocationEnum.adUseClient
                     ' DS_FILIAIS_ACESSO is either NULL, meaning no branch restriction, or a
                     ' ';'-separated list of branch codes. With Codigo_Filial "2", "2" matches
-                    ' exactly, "1;2" matches '%;2%' and "2;5" matches '%2;%'. Only entities
+                    ' exactly, "1;2" matches '%;2' and "2;5" matches '2;%', "12" does not. Only entities
                     ' flagged X_VENDEDOR = 1 are accepted.
                     sSql = "SELECT DS_ENTIDADE FROM DBO.TBL_ENTIDADES WHERE CD_ENTIDADE = " & txt_Vendedor_Indicador_Venda.Text & " AND X_VENDEDOR = 1 AND " &
                "(DS_FILIAIS_ACESSO IS NULL OR " &
                "DS_FILIAIS_ACESSO = '" & Codigo_Filial & "' OR " &
-               "DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "%' OR " &
-               "DS_FILIAIS_ACESSO LIKE '%" & Codigo_Filial & ";%')"
+               "DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & ";%' OR " &
+               "DS_FILIAIS_ACESSO LIKE '" & Codigo_Filial & ";%' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "')"
                     Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, 0, Tb_Habilidades, sSql)
                     sSql = String.Empty
                     If .RecordCount = 0 Then

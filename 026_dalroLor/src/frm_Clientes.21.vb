@@ -40,13 +40,13 @@ Partial Public Class frm_Clientes
             Dim sql As String
 
             ' A salesperson matches when DS_FILIAIS_ACESSO is NULL (no branch restriction), equals
-            ' the current branch, or holds the branch next to a semicolon. For example, with
-            ' branch 5 the list "3;5" matches through '%;5%'.
+            ' the current branch, or holds the branch as a whole list entry. For example, with
+            ' branch 5 the list "3;5" matches through '%;5' and "3;15" does not.
             sql = "SELECT CD_ENTIDADE, DS_ENTIDADE" _
                 & " FROM DBO.TBL_ENTIDADES" _
                 & " WHERE CD_ENTIDADE = " & CStr(Codigo_Usuario_Vendedor) _
                 & " AND X_VENDEDOR = 1" _
-                & " AND (DS_FILIAIS_ACESSO IS NULL OR DS_FILIAIS_ACESSO = '" & Codigo_Filial & "' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "%' OR DS_FILIAIS_ACESSO LIKE '%" & Codigo_Filial & ";%')"
+                & " AND (DS_FILIAIS_ACESSO IS NULL OR DS_FILIAIS_ACESSO = '" & Codigo_Filial & "' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & ";%' OR DS_FILIAIS_ACESSO LIKE '" & Codigo_Filial & ";%' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "')"
 
             Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, rsBusca, sql)
             sql = String.Empty

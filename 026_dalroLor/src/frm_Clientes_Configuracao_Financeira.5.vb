@@ -226,7 +226,7 @@ Partial Public Class frm_Clientes_Configuracao_Financeira
                 With NomeVendedor
                     .ActiveConnection = ConexaoBd.CnBanco
                     .CursorLocation = ADODB.CursorLocationEnum.adUseClient
-                    Vendedor_SQL = "SELECT CD_ENTIDADE, DS_ENTIDADE FROM DBO.TBL_ENTIDADES WHERE CD_ENTIDADE = " & Me.txt_Vendedor.Text & " AND X_VENDEDOR = 1 AND (DS_FILIAIS_ACESSO IS NULL OR DS_FILIAIS_ACESSO = '" & Variaveis.Codigo_Filial & "' OR DS_FILIAIS_ACESSO LIKE '%;" & Variaveis.Codigo_Filial & "%' OR DS_FILIAIS_ACESSO LIKE '%" & Variaveis.Codigo_Filial & ";%')" & Get_Filtro_Entidade_Filial(Me)
+                    Vendedor_SQL = "SELECT CD_ENTIDADE, DS_ENTIDADE FROM DBO.TBL_ENTIDADES WHERE CD_ENTIDADE = " & Me.txt_Vendedor.Text & " AND X_VENDEDOR = 1 AND (DS_FILIAIS_ACESSO IS NULL OR DS_FILIAIS_ACESSO = '" & Variaveis.Codigo_Filial & "' OR DS_FILIAIS_ACESSO LIKE '%;" & Variaveis.Codigo_Filial & ";%' OR DS_FILIAIS_ACESSO LIKE '" & Variaveis.Codigo_Filial & ";%' OR DS_FILIAIS_ACESSO LIKE '%;" & Variaveis.Codigo_Filial & "')" & Get_Filtro_Entidade_Filial(Me)
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, NomeVendedor, Vendedor_SQL)
                     Vendedor_SQL = String.Empty
                     If .RecordCount = 0 Then

@@ -114,7 +114,7 @@ Partial Public Class frm_Clientes_Simplificado
                     ' appended.
                     strSql = "SELECT CD_ENTIDADE, DS_ENTIDADE FROM DBO.TBL_ENTIDADES" &
                          " WHERE CD_ENTIDADE = " & CLng(txt_Vendedor.Text) & " AND X_VENDEDOR = 1 AND (DS_FILIAIS_ACESSO IS NULL OR DS_FILIAIS_ACESSO = '" & Codigo_Filial &
-                         "' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "%' OR DS_FILIAIS_ACESSO LIKE '%" & Codigo_Filial & ";%')" & Funcoes.Get_Filtro_Entidade_Filial(Me)
+                         "' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & ";%' OR DS_FILIAIS_ACESSO LIKE '" & Codigo_Filial & ";%' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "')" & Funcoes.Get_Filtro_Entidade_Filial(Me)
                     Abrir_RecordSet(MethodInfo.GetCurrentMethod.Name, Me.Name, 0, Rst, strSql)
                     strSql = String.Empty
                     ' No matching vendor cancels, so focus stays until a valid code or an empty
@@ -450,7 +450,7 @@ Partial Public Class frm_Clientes_Simplificado
                 ' left unchanged.
                 Dim strSql As String = "SELECT CD_ENTIDADE, DS_ENTIDADE FROM DBO.TBL_ENTIDADES" &
                                      " WHERE CD_ENTIDADE = " & Codigo_Usuario_Vendedor & " AND X_VENDEDOR = 1 AND (DS_FILIAIS_ACESSO IS NULL OR DS_FILIAIS_ACESSO = '" & Codigo_Filial &
-                                     "' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "%' OR DS_FILIAIS_ACESSO LIKE '%" & Codigo_Filial & ";%')"
+                                     "' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & ";%' OR DS_FILIAIS_ACESSO LIKE '" & Codigo_Filial & ";%' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "')"
                 Abrir_RecordSet(MethodInfo.GetCurrentMethod.Name, Me.Name, 0, Rst, strSql)
                 strSql = String.Empty
                 If .RecordCount > 0 Then

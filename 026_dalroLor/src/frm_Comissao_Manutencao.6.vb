@@ -249,8 +249,8 @@ Partial Public Class frm_Comissao_Manutencao
                           " AND X_VENDEDOR = 1" &
                           " AND (DS_FILIAIS_ACESSO IS NULL" &
                           " OR DS_FILIAIS_ACESSO = '" & Codigo_Filial & "'" &
-                          " OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "%'" &
-                          " OR DS_FILIAIS_ACESSO LIKE '%" & Codigo_Filial & ";%')" &
+                          " OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & ";%'" &
+                          " OR DS_FILIAIS_ACESSO LIKE '" & Codigo_Filial & ";%' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "')" &
                           Get_Filtro_Entidade_Filial(Me)
 
                     Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, 0, Rst_Vendedor, Sql)

@@ -156,8 +156,8 @@ Partial Public Class frm_Contratos_Gestao_Valores_Fixos
                                  " AND X_VENDEDOR = 1" &
                                  " AND (DS_FILIAIS_ACESSO IS NULL OR" &
                                        " DS_FILIAIS_ACESSO = '" & Codigo_Filial & "' OR" &
-                                       " DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "%' OR" &
-                                       " DS_FILIAIS_ACESSO LIKE '%" & Codigo_Filial & ";%')" &
+                                       " DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & ";%' OR" &
+                                       " DS_FILIAIS_ACESSO LIKE '" & Codigo_Filial & ";%' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "')" &
                                             Get_Filtro_Entidade_Filial(Me))
 
                     Do While True

@@ -278,8 +278,8 @@ Partial Public Class frm_Contratos_Gestao_Valores_Variaveis
                             "X_VENDEDOR = 1 AND " & _
                             "(DS_FILIAIS_ACESSO IS NULL OR " & _
                             "DS_FILIAIS_ACESSO = '" & Codigo_Filial & "' OR " & _
-                            "DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "%' OR " & _
-                            "DS_FILIAIS_ACESSO LIKE '%" & Codigo_Filial & ";%')" & Get_Filtro_Entidade_Filial(Me)
+                            "DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & ";%' OR " & _
+                            "DS_FILIAIS_ACESSO LIKE '" & Codigo_Filial & ";%' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "')" & Get_Filtro_Entidade_Filial(Me)
                 Do
                     Try
                         Rst_Campo.Open(Cmd_Campo, , CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockReadOnly)

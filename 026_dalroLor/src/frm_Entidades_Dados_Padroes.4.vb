@@ -411,10 +411,10 @@ Partial Public Class frm_Entidades_Dados_Padroes
 
                 ' A seller must have X_VENDEDOR = 1 and be open to the current branch. A null
                 ' DS_FILIAIS_ACESSO means every branch; otherwise the branch code must equal the
-                ' whole value or appear next to a semicolon. For branch 2, the values "2", "1;2"
+                ' whole value or be a whole entry of the ';' list. For branch 2, the values "2", "1;2"
                 ' and "2;5" all pass. Get_Filtro_Entidade_Filial adds its text to the end of the
                 ' WHERE clause.
-                Sql = "SELECT CD_ENTIDADE, DS_ENTIDADE FROM DBO.TBL_ENTIDADES WHERE CD_ENTIDADE = " & txt_Vendedor.Text & " AND X_VENDEDOR = 1 AND (DS_FILIAIS_ACESSO IS NULL OR DS_FILIAIS_ACESSO = '" & Codigo_Filial & "' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "%' OR DS_FILIAIS_ACESSO LIKE '%" & Codigo_Filial & ";%')" & Get_Filtro_Entidade_Filial(Me)
+                Sql = "SELECT CD_ENTIDADE, DS_ENTIDADE FROM DBO.TBL_ENTIDADES WHERE CD_ENTIDADE = " & txt_Vendedor.Text & " AND X_VENDEDOR = 1 AND (DS_FILIAIS_ACESSO IS NULL OR DS_FILIAIS_ACESSO = '" & Codigo_Filial & "' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & ";%' OR DS_FILIAIS_ACESSO LIKE '" & Codigo_Filial & ";%' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "')" & Get_Filtro_Entidade_Filial(Me)
                 Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod().Name, Name, 0, Tb, Sql) : Sql = String.Empty
                 ' An unknown seller, or one not open to this branch, flags the field and keeps
                 ' focus there.

@@ -36,11 +36,11 @@ Partial Public Class frm_Entidades_Manutencao
                     .CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
                     ' The branch clause accepts a Null DS_FILIAIS_ACESSO, an exact match, or a
-                    ' match inside a semicolon-separated list. For example, with Codigo_Filial
-                    ' "2", "1;2" matches through '%;2%' and "2;5" through '%2;%'.
+                    ' whole entry of a semicolon-separated list. For example, with Codigo_Filial
+                    ' "2", "1;2" matches through '%;2' and "2;5" through '2;%'.
                     ' Get_Filtro_Entidade_Filial is appended as-is after the closing parenthesis,
                     ' so its text must begin with its own connector or be empty.
-                    vSql_Pesquisa = "SELECT CD_ENTIDADE, DS_ENTIDADE FROM DBO.TBL_ENTIDADES WHERE CD_ENTIDADE = " & txt_Vendedor.Text & " AND X_VENDEDOR = 1 AND (DS_FILIAIS_ACESSO IS NULL OR DS_FILIAIS_ACESSO = '" & Codigo_Filial & "' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "%' OR DS_FILIAIS_ACESSO LIKE '%" & Codigo_Filial & ";%')" & Get_Filtro_Entidade_Filial(Me)
+                    vSql_Pesquisa = "SELECT CD_ENTIDADE, DS_ENTIDADE FROM DBO.TBL_ENTIDADES WHERE CD_ENTIDADE = " & txt_Vendedor.Text & " AND X_VENDEDOR = 1 AND (DS_FILIAIS_ACESSO IS NULL OR DS_FILIAIS_ACESSO = '" & Codigo_Filial & "' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & ";%' OR DS_FILIAIS_ACESSO LIKE '" & Codigo_Filial & ";%' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "')" & Get_Filtro_Entidade_Filial(Me)
 
                     Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rec_Pesquisa, vSql_Pesquisa)
 

@@ -285,7 +285,7 @@ Sair:
                     ' the same "not found" error.
                     Dim Comando As String = "SELECT CD_ENTIDADE, DS_ENTIDADE FROM DBO.TBL_ENTIDADES " &
                                             "WHERE CD_ENTIDADE = " & txt_Vendedor_Indicador_Venda.Text & " AND X_VENDEDOR = 1 " &
-                                          "AND (DS_FILIAIS_ACESSO IS NULL OR DS_FILIAIS_ACESSO = '" & Variaveis.Codigo_Filial & "' OR DS_FILIAIS_ACESSO LIKE '%;" & Variaveis.Codigo_Filial & "%' OR DS_FILIAIS_ACESSO LIKE '%" & Variaveis.Codigo_Filial & ";%')"
+                                          "AND (DS_FILIAIS_ACESSO IS NULL OR DS_FILIAIS_ACESSO = '" & Variaveis.Codigo_Filial & "' OR DS_FILIAIS_ACESSO LIKE '%;" & Variaveis.Codigo_Filial & ";%' OR DS_FILIAIS_ACESSO LIKE '" & Variaveis.Codigo_Filial & ";%' OR DS_FILIAIS_ACESSO LIKE '%;" & Variaveis.Codigo_Filial & "')"
                     Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rds, Comando)
                     Comando = String.Empty
                     If .RecordCount = 0 Then

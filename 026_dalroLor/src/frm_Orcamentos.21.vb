@@ -241,13 +241,13 @@ Partial Public Class frm_Orcamentos
                     .CursorLocation = CursorLocationEnum.adUseClient
 
                     ' A salesperson must have X_VENDEDOR = 1. DS_FILIAIS_ACESSO must be null,
-                    ' equal to Codigo_Filial, or contain Codigo_Filial next to a semicolon.
+                    ' equal to Codigo_Filial, or hold Codigo_Filial as a whole ';' list entry.
                     ' Get_Filtro_Entidade_Filial adds its own condition to the end.
                     Dim strSQL As String = "SELECT DS_ENTIDADE FROM DBO.TBL_ENTIDADES " &
                                            "WHERE CD_ENTIDADE = " & txt_Vendedor.Text & " AND X_VENDEDOR = 1" &
                                             " AND (DS_FILIAIS_ACESSO IS NULL OR DS_FILIAIS_ACESSO = '" & Codigo_Filial & "'" &
-                                            " OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "%'" &
-                                            " OR DS_FILIAIS_ACESSO LIKE '%" & Codigo_Filial & ";%')" &
+                                            " OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & ";%'" &
+                                            " OR DS_FILIAIS_ACESSO LIKE '" & Codigo_Filial & ";%' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "')" &
                                             Get_Filtro_Entidade_Filial(Me)
                     Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Name, 0, tbVendedor, strSQL)
                     strSQL = String.Empty

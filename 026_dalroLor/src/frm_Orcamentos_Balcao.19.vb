@@ -130,8 +130,8 @@ Partial Public Class frm_Orcamentos_Balcao
                     .CursorLocation = ADODB.CursorLocationEnum.adUseClient
                     ' A salesperson matches when DS_FILIAIS_ACESSO is NULL, equals the branch
                     ' code, or holds it in a semicolon list. With Codigo_Filial 2, "2" matches
-                    ' exactly, "1;2" matches '%;2%' and "2;5" matches '%2;%'.
-                    MySQL = "SELECT DS_ENTIDADE FROM DBO.TBL_ENTIDADES WHERE CD_ENTIDADE = " & txt_Vendedor.Text & " AND X_VENDEDOR = 1" & " AND (DS_FILIAIS_ACESSO IS NULL OR DS_FILIAIS_ACESSO = '" & Codigo_Filial & "' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "%' OR DS_FILIAIS_ACESSO LIKE '%" & Codigo_Filial & ";%')" & Get_Filtro_Entidade_Filial(Me)
+                    ' exactly, "1;2" matches '%;2' and "2;5" matches '2;%'.
+                    MySQL = "SELECT DS_ENTIDADE FROM DBO.TBL_ENTIDADES WHERE CD_ENTIDADE = " & txt_Vendedor.Text & " AND X_VENDEDOR = 1" & " AND (DS_FILIAIS_ACESSO IS NULL OR DS_FILIAIS_ACESSO = '" & Codigo_Filial & "' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & ";%' OR DS_FILIAIS_ACESSO LIKE '" & Codigo_Filial & ";%' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "')" & Get_Filtro_Entidade_Filial(Me)
                     ' Open is retried for as long as Get_DeadLock returns True. Any other failure
                     ' leaves the loop with the recordset unopened.
                     Do

@@ -339,7 +339,7 @@ Partial Public Class frm_Ordem_Servico
                           "WHERE CD_ENTIDADE = " & txt_Vendedor.Text & " AND " &
                           "X_VENDEDOR = 1 AND " &
                           "(DS_FILIAIS_ACESSO IS NULL OR DS_FILIAIS_ACESSO = '" & Codigo_Filial & "' OR " &
-                          "DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "%' OR DS_FILIAIS_ACESSO LIKE '%" & Codigo_Filial & ";%')" &
+                          "DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & ";%' OR DS_FILIAIS_ACESSO LIKE '" & Codigo_Filial & ";%' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "')" &
                           Get_Filtro_Entidade_Filial(Me)
 
                     Abrir_RecordSet(MethodBase.GetCurrentMethod().Name, Me.Name, Nothing, Rst_Pesquisa, Sql)

@@ -304,7 +304,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
 
                     Ssql = "SELECT DS_ENTIDADE " &
                            "FROM DBO.TBL_ENTIDADES " &
-                           "WHERE CD_ENTIDADE = " & txt_Vendedor.Text & " AND X_VENDEDOR = 1 AND (DS_FILIAIS_ACESSO IS NULL OR DS_FILIAIS_ACESSO = '" & Codigo_Filial & "' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "%' OR DS_FILIAIS_ACESSO LIKE '%" & Codigo_Filial & ";%')" _
+                           "WHERE CD_ENTIDADE = " & txt_Vendedor.Text & " AND X_VENDEDOR = 1 AND (DS_FILIAIS_ACESSO IS NULL OR DS_FILIAIS_ACESSO = '" & Codigo_Filial & "' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & ";%' OR DS_FILIAIS_ACESSO LIKE '" & Codigo_Filial & ";%' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "')" _
                                   & Get_Filtro_Entidade_Filial(Me)
 
                     Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name,

@@ -164,14 +164,14 @@ Partial Public Class frm_Outras_Notas_Dinamico
 
                     ' The seller must be flagged X_VENDEDOR = 1 and either have no branch list or
                     ' include the current branch. With branch 5, the values "5", "2;5" and "5;7"
-                    ' all match, through the equality and the two LIKE patterns.
+                    ' all match, through the equality and the LIKE patterns; "15" does not.
                     str_Sql = "SELECT CD_ENTIDADE, DS_ENTIDADE " &
                               "FROM DBO.TBL_ENTIDADES " &
                               "WHERE CD_ENTIDADE = " & txt_Vendedor.Text &
                               " AND X_VENDEDOR = 1" &
                               " AND (DS_FILIAIS_ACESSO IS NULL OR DS_FILIAIS_ACESSO = '" & Variaveis.Codigo_Filial & "'" &
-                              " OR DS_FILIAIS_ACESSO LIKE '%;" & Variaveis.Codigo_Filial & "%'" &
-                              " OR DS_FILIAIS_ACESSO LIKE '%" & Variaveis.Codigo_Filial & ";%')" &
+                              " OR DS_FILIAIS_ACESSO LIKE '%;" & Variaveis.Codigo_Filial & ";%'" &
+                              " OR DS_FILIAIS_ACESSO LIKE '" & Variaveis.Codigo_Filial & ";%' OR DS_FILIAIS_ACESSO LIKE '%;" & Variaveis.Codigo_Filial & "')" &
                               Get_Filtro_Entidade_Filial(Me)
 
                     Call Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, object_Recordset, str_Sql)

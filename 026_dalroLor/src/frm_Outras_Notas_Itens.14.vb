@@ -147,8 +147,8 @@ Partial Public Class frm_Outras_Notas_Itens
             Dim Nome As Object = Nothing
             If IsNumeric(txt_Vendedor.Text) Then
                 Nome = Busca_Valor_Parametros("SELECT DS_ENTIDADE FROM DBO.SEL_VENDEDORES_PESQUISA_SIMPLIFICADA WHERE CD_ENTIDADE = ? AND X_VENDEDOR = 1 AND " &
-                                              "(DS_FILIAIS_ACESSO IS NULL OR DS_FILIAIS_ACESSO = ? OR DS_FILIAIS_ACESSO LIKE ? OR DS_FILIAIS_ACESSO LIKE ?)",
-                                              CLng(txt_Vendedor.Text), CStr(Codigo_Filial), "%;" & Codigo_Filial & "%", "%" & Codigo_Filial & ";%")
+                                              "(DS_FILIAIS_ACESSO IS NULL OR DS_FILIAIS_ACESSO = ? OR DS_FILIAIS_ACESSO LIKE ? OR DS_FILIAIS_ACESSO LIKE ? OR DS_FILIAIS_ACESSO LIKE ?)",
+                                              CLng(txt_Vendedor.Text), CStr(Codigo_Filial), "%;" & Codigo_Filial & ";%", Codigo_Filial & ";%", "%;" & Codigo_Filial)
             End If
 
             If Nome Is Nothing Then

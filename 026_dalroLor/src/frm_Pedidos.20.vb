@@ -386,7 +386,7 @@ Partial Public Class frm_Pedidos
                     .CursorLocation = CursorLocationEnum.adUseClient
                 End With
                 Dim Cm_SQL As String
-                Cm_SQL = "SELECT DS_ENTIDADE FROM DBO.TBL_ENTIDADES WHERE CD_ENTIDADE = " + txt_Vendedor.Text + " AND X_VENDEDOR = 1 AND (DS_FILIAIS_ACESSO IS NULL OR DS_FILIAIS_ACESSO = '" + CStr(Variaveis.Codigo_Filial) + "' OR DS_FILIAIS_ACESSO LIKE '%;" + CStr(Variaveis.Codigo_Filial) + "%' OR DS_FILIAIS_ACESSO LIKE '%" + CStr(Variaveis.Codigo_Filial) + ";%')" & Funcoes.Get_Filtro_Entidade_Filial(Me)
+                Cm_SQL = "SELECT DS_ENTIDADE FROM DBO.TBL_ENTIDADES WHERE CD_ENTIDADE = " + txt_Vendedor.Text + " AND X_VENDEDOR = 1 AND (DS_FILIAIS_ACESSO IS NULL OR DS_FILIAIS_ACESSO = '" + CStr(Variaveis.Codigo_Filial) + "' OR DS_FILIAIS_ACESSO LIKE '%;" + CStr(Variaveis.Codigo_Filial) + ";%' OR DS_FILIAIS_ACESSO LIKE '" + CStr(Variaveis.Codigo_Filial) + ";%' OR DS_FILIAIS_ACESSO LIKE '%;" + CStr(Variaveis.Codigo_Filial) + "')" & Funcoes.Get_Filtro_Entidade_Filial(Me)
                 Procedures.Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Name, 0, Cn_Pesquisa, Cm_SQL)
                 Cm_SQL = String.Empty
                 If Cn_Pesquisa.RecordCount = 0 Then

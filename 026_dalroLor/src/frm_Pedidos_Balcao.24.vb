@@ -436,7 +436,7 @@ Partial Public Class frm_Pedidos_Balcao
                         & "WHERE CD_ENTIDADE = " & txt_Vendedor.Text & " " _
                         & "AND X_VENDEDOR = 1 " _
                         & "AND (DS_FILIAIS_ACESSO IS NULL OR DS_FILIAIS_ACESSO = '" & Codigo_Filial & "' " _
-                        & "OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "%' OR DS_FILIAIS_ACESSO LIKE '%" & Codigo_Filial & ";%')" _
+                        & "OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & ";%' OR DS_FILIAIS_ACESSO LIKE '" & Codigo_Filial & ";%' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "')" _
                         & Get_Filtro_Entidade_Filial(Me)
 
                 End With

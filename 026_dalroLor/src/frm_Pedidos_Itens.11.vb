@@ -35,7 +35,7 @@ Partial Public Class frm_Pedidos_Itens
                   "TBL_ENTIDADES_1.DS_ENTIDADE FROM DBO.TBL_ENTIDADES INNER JOIN " &
                   "DBO.TBL_ENTIDADES AS TBL_ENTIDADES_1 ON DBO.TBL_ENTIDADES.CD_VENDEDOR = TBL_ENTIDADES_1.CD_ENTIDADE " &
                   "WHERE (DBO.TBL_ENTIDADES.CD_ENTIDADE = " & frm_Pedidos.txt_Cliente.Text & ") AND (TBL_ENTIDADES_1.DS_FILIAIS_ACESSO IS NULL OR " &
-                  "TBL_ENTIDADES_1.DS_FILIAIS_ACESSO = '" & Codigo_Filial & "' OR TBL_ENTIDADES_1.DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "%' OR TBL_ENTIDADES_1.DS_FILIAIS_ACESSO LIKE '%" & Codigo_Filial & ";%')"
+                  "TBL_ENTIDADES_1.DS_FILIAIS_ACESSO = '" & Codigo_Filial & "' OR TBL_ENTIDADES_1.DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & ";%' OR TBL_ENTIDADES_1.DS_FILIAIS_ACESSO LIKE '" & Codigo_Filial & ";%' OR TBL_ENTIDADES_1.DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "')"
 
             Procedures.Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, rs, SQL)
             SQL = String.Empty

@@ -279,12 +279,12 @@ Partial Public Class frm_Pedidos_Itens
                     .CursorLocation = ADODB.CursorLocationEnum.adUseClient
                 End With
                 ' A null DS_FILIAIS_ACESSO admits the salesperson in every branch. Otherwise the
-                ' branch code must equal the list or appear in it next to a semicolon. For
-                ' example, "1;3;5" matches branch 3 through "%;3%".
+                ' branch code must equal the list or be a whole entry of it. For
+                ' example, "1;3;5" matches branch 3 through "%;3;%".
                 sSQL = "SELECT DS_ENTIDADE, PR_COMISSAO, CD_ALMOXARIFADO, DS_ALMOXARIFADO FROM DBO.SEL_VENDEDORES_PESQUISA_SIMPLIFICADA " & _
                             "WHERE CD_ENTIDADE = " & txt_Vendedor.Text & " AND X_VENDEDOR = 1 AND (DS_FILIAIS_ACESSO IS NULL OR DS_FILIAIS_ACESSO = '" & _
-                            Codigo_Filial & "' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "%' OR DS_FILIAIS_ACESSO LIKE '%" & Codigo_Filial & _
-                            ";%')" & Funcoes.Get_Filtro_Entidade_Filial(Me)
+                            Codigo_Filial & "' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & ";%' OR DS_FILIAIS_ACESSO LIKE '" & Codigo_Filial & _
+                            ";%' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "')" & Funcoes.Get_Filtro_Entidade_Filial(Me)
 
                 Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, RS, sSQL)
 

@@ -346,11 +346,11 @@ Partial Public Class frm_Pedidos_Servicos
                 .ActiveConnection = CnBanco
                 .CursorLocation = 3
                 ' A salesperson qualifies when DS_FILIAIS_ACESSO is null, equals the branch, or
-                ' contains it in a semicolon-separated list. For example, "1;3" matches branch 3
-                ' through '%;3%'.
+                ' holds it as a whole entry of a semicolon-separated list. For example, "1;3"
+                ' matches branch 3 through '%;3'.
                 Comando_SQL = "SELECT DBO.TBL_ENTIDADES.CD_ENTIDADE, DBO.TBL_ENTIDADES.CD_VENDEDOR, TBL_ENTIDADES_1.DS_ENTIDADE " &
                     "FROM DBO.TBL_ENTIDADES INNER JOIN DBO.TBL_ENTIDADES AS TBL_ENTIDADES_1 ON DBO.TBL_ENTIDADES.CD_VENDEDOR = TBL_ENTIDADES_1.CD_ENTIDADE " &
-                    "WHERE (DBO.TBL_ENTIDADES.CD_ENTIDADE = " & Val(frm_Pedidos.txt_Cliente.Text) & ") AND (TBL_ENTIDADES_1.DS_FILIAIS_ACESSO IS NULL OR TBL_ENTIDADES_1.DS_FILIAIS_ACESSO = '" & Codigo_Filial & "' OR TBL_ENTIDADES_1.DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "%' OR TBL_ENTIDADES_1.DS_FILIAIS_ACESSO LIKE '%" & Codigo_Filial & ";%')"
+                    "WHERE (DBO.TBL_ENTIDADES.CD_ENTIDADE = " & Val(frm_Pedidos.txt_Cliente.Text) & ") AND (TBL_ENTIDADES_1.DS_FILIAIS_ACESSO IS NULL OR TBL_ENTIDADES_1.DS_FILIAIS_ACESSO = '" & Codigo_Filial & "' OR TBL_ENTIDADES_1.DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & ";%' OR TBL_ENTIDADES_1.DS_FILIAIS_ACESSO LIKE '" & Codigo_Filial & ";%' OR TBL_ENTIDADES_1.DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "')"
 
                 Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, Tabela, Comando_SQL)
 

@@ -405,7 +405,7 @@ Partial Public Class frm_PesqEntidades
                      "frm_Importar_NFe",
                      "frm_Importar_NFCe"
 
-                    StrSQL = StrSQL & " And (DS_FILIAIS_ACESSO Is NULL Or DS_FILIAIS_ACESSO = '" & Codigo_Filial & "' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "%' OR DS_FILIAIS_ACESSO LIKE '%" & Codigo_Filial & ";%')"
+                    StrSQL = StrSQL & " And (DS_FILIAIS_ACESSO Is NULL Or DS_FILIAIS_ACESSO = '" & Codigo_Filial & "' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & ";%' OR DS_FILIAIS_ACESSO LIKE '" & Codigo_Filial & ";%' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "')"
 
                     StrSQL = StrSQL & " AND (X_VENDEDOR = 1)" & Get_Filtro_Entidade_Filial(Me)
 

@@ -130,7 +130,7 @@ Partial Public Class frm_Pre_Venda
                     Sql = "SELECT CD_ALMOXARIFADO FROM DBO.TBL_ENTIDADES " & _
                     "WHERE CD_ENTIDADE = " & txt_Vendedor.Text & " " & _
                     "AND X_VENDEDOR = 1 " & _
-                    "AND (DS_FILIAIS_ACESSO IS NULL OR DS_FILIAIS_ACESSO = '" & Codigo_Filial & "' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "%' OR DS_FILIAIS_ACESSO LIKE '%" & Codigo_Filial & ";%')"
+                    "AND (DS_FILIAIS_ACESSO IS NULL OR DS_FILIAIS_ACESSO = '" & Codigo_Filial & "' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & ";%' OR DS_FILIAIS_ACESSO LIKE '" & Codigo_Filial & ";%' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "')"
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, TbVendedores, Sql)
                     Sql = String.Empty
                     If .RecordCount > 0 Then

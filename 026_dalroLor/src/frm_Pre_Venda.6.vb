@@ -420,7 +420,7 @@ Partial Public Class frm_Pre_Venda
                 ' The seller must have X_VENDEDOR = 1 and either no DS_FILIAIS_ACESSO or the
                 ' current branch in that semicolon list. With branch 2, "2", "1;2" and "2;5" all
                 ' match. Get_Filtro_Entidade_Filial appends further conditions.
-                Sql = "SELECT CD_ALMOXARIFADO, DS_ENTIDADE FROM DBO.TBL_ENTIDADES WHERE CD_ENTIDADE = " & txt_Vendedor.Text & " AND X_VENDEDOR = 1" & " AND (DS_FILIAIS_ACESSO IS NULL OR DS_FILIAIS_ACESSO = '" & Variaveis.Codigo_Filial & "' OR DS_FILIAIS_ACESSO LIKE '%;" & Variaveis.Codigo_Filial & "%' OR DS_FILIAIS_ACESSO LIKE '%" & Variaveis.Codigo_Filial & ";%')" & Get_Filtro_Entidade_Filial(Me)
+                Sql = "SELECT CD_ALMOXARIFADO, DS_ENTIDADE FROM DBO.TBL_ENTIDADES WHERE CD_ENTIDADE = " & txt_Vendedor.Text & " AND X_VENDEDOR = 1" & " AND (DS_FILIAIS_ACESSO IS NULL OR DS_FILIAIS_ACESSO = '" & Variaveis.Codigo_Filial & "' OR DS_FILIAIS_ACESSO LIKE '%;" & Variaveis.Codigo_Filial & ";%' OR DS_FILIAIS_ACESSO LIKE '" & Variaveis.Codigo_Filial & ";%' OR DS_FILIAIS_ACESSO LIKE '%;" & Variaveis.Codigo_Filial & "')" & Get_Filtro_Entidade_Filial(Me)
                 Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 00, Reg, Sql)
                 Sql = String.Empty
 
