@@ -258,7 +258,7 @@ Partial Public Class frm_Notas_Faturamento
 
                                         If X_Estoque_Ok Then
                                             If Trim(X_Texto_Alerta) <> "" Then
-                                                X_Texto_Alerta = X_Texto_Alerta & vbCrLf & vbCrLf & "Estoque Disponível: " & RecordSet.Fields("NR_ESTOQUE_DISPONIVEL").Value & vbCrLf & "Quantidade Solicitada: " & X_Quantidade_Solicitada & vbCrLf & "PRODUTO: " & RecordSet.Fields("CD_MATERIAL").Value & " - " & RecordSet.Fields("DS_MATERIAL").Value & vbCrLf & "ALMOXARIFADO: " & RecordSet.Fields("CD_ALMOXARIFADO").Value & " - " & RecordSet.Fields("DS_ALMOXARIFADO").Value
+                                                X_Texto_Alerta = X_Texto_Alerta & vbCrLf & vbCrLf & "Estoque Disponível: 0,00" & vbCrLf & "Quantidade Solicitada: " & X_Quantidade_Solicitada & vbCrLf & "PRODUTO: " & X_Codigo_Produto & vbCrLf & "ALMOXARIFADO: " & X_CodigoAlmoxarifado
                                             Else
                                                 X_Texto_Alerta = "Não Existe Estoque para o Almoxarifado Solicitado." & vbCrLf & vbCrLf & "Estoque Disponível: 0,00" & vbCrLf & "Quantidade Solicitada: " & X_Quantidade_Solicitada & vbCrLf & "PRODUTO: " & X_Codigo_Produto & vbCrLf & "ALMOXARIFADO: " & X_CodigoAlmoxarifado
                                             End If
@@ -295,9 +295,9 @@ Partial Public Class frm_Notas_Faturamento
 
                                     If X_Estoque_Ok Then
                                         If Trim(X_Texto_Alerta) <> "" Then
-                                            X_Texto_Alerta = X_Texto_Alerta & vbCrLf & vbCrLf & "Estoque Disponível: " & RecordSet.Fields("NR_ESTOQUE_DISPONIVEL").Value & vbCrLf & "Quantidade Solicitada: " & X_Quantidade_Solicitada & vbCrLf & "PRODUTO: " & RecordSet.Fields("CD_MATERIAL").Value & " - " & RecordSet.Fields("DS_MATERIAL").Value & vbCrLf & "LOTE: " & X_CodigoLote
+                                            X_Texto_Alerta = X_Texto_Alerta & vbCrLf & vbCrLf & "Estoque Disponível: 0,00" & vbCrLf & "Quantidade Solicitada: " & X_Quantidade_Solicitada & vbCrLf & "PRODUTO: " & X_Codigo_Produto & vbCrLf & "LOTE: " & X_CodigoLote
                                         Else
-                                            X_Texto_Alerta = "Não Existe Estoque para o Lote Solicitado." & vbCrLf & vbCrLf & "Estoque Disponível: " & RecordSet.Fields("NR_ESTOQUE_DISPONIVEL").Value & vbCrLf & "Quantidade Solicitada: " & X_Quantidade_Solicitada & vbCrLf & "PRODUTO: " & RecordSet.Fields("CD_MATERIAL").Value & " - " & RecordSet.Fields("DS_MATERIAL").Value & vbCrLf & "LOTE: " & X_CodigoLote
+                                            X_Texto_Alerta = "Não Existe Estoque para o Lote Solicitado." & vbCrLf & vbCrLf & "Estoque Disponível: 0,00" & vbCrLf & "Quantidade Solicitada: " & X_Quantidade_Solicitada & vbCrLf & "PRODUTO: " & X_Codigo_Produto & vbCrLf & "LOTE: " & X_CodigoLote
                                         End If
                                     Else
                                         ' Same as the warehouse case, using the lot code instead.

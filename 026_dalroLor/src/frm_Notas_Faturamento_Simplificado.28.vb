@@ -362,10 +362,10 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                                     If RegistroSepr Then
                                         If Trim(X_Msg_Erro) <> "" Then
                                             X_Msg_Erro = X_Msg_Erro & vbCrLf & vbCrLf &
-                                                        "Estoque Disponível: " & RsEstoque.Fields("NR_ESTOQUE_DISPONIVEL").Value & vbCrLf &
+                                                        "Estoque Disponível: 0,00" & vbCrLf &
                                                         "Quantidade Solicitada: " & X_Qtd_Solicitada & vbCrLf &
-                                                        "PRODUTO: " & RsEstoque.Fields("CD_MATERIAL").Value & " - " & RsEstoque.Fields("DS_MATERIAL").Value & vbCrLf &
-                                                        "ALMOXARIFADO: " & RsEstoque.Fields("CD_ALMOXARIFADO").Value & " - " & RsEstoque.Fields("DS_ALMOXARIFADO").Value
+                                                        "PRODUTO: " & X_Cod_Material & vbCrLf &
+                                                        "ALMOXARIFADO: " & X_Cod_Almoxarifado
                                         Else
                                             X_Msg_Erro = "Não Existe Estoque para o Almoxarifado Solicitado." & vbCrLf & vbCrLf &
                                                                 "Estoque Disponível: 0,00" & vbCrLf &
@@ -410,15 +410,15 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                             If RegistroSepr Then
                                 If Trim(X_Msg_Erro) <> "" Then
                                     X_Msg_Erro = X_Msg_Erro & vbCrLf & vbCrLf &
-                                                            "Estoque Disponível: " & RsEstoque.Fields("NR_ESTOQUE_DISPONIVEL").Value & vbCrLf &
+                                                            "Estoque Disponível: 0,00" & vbCrLf &
                                                             "Quantidade Solicitada: " & X_Qtd_Solicitada & vbCrLf &
-                                                            "PRODUTO: " & RsEstoque.Fields("CD_MATERIAL").Value & " - " & RsEstoque.Fields("DS_MATERIAL").Value & vbCrLf &
+                                                            "PRODUTO: " & X_Cod_Material & vbCrLf &
                                                             "LOTE: " & X_Cod_Lote
                                 Else
                                     X_Msg_Erro = "Não Existe Estoque para o Lote Solicitado." & vbCrLf & vbCrLf &
-                                                            "Estoque Disponível: " & RsEstoque.Fields("NR_ESTOQUE_DISPONIVEL").Value & vbCrLf &
+                                                            "Estoque Disponível: 0,00" & vbCrLf &
                                                             "Quantidade Solicitada: " & X_Qtd_Solicitada & vbCrLf &
-                                                            "PRODUTO: " & RsEstoque.Fields("CD_MATERIAL").Value & " - " & RsEstoque.Fields("DS_MATERIAL").Value & vbCrLf &
+                                                            "PRODUTO: " & X_Cod_Material & vbCrLf &
                                                             "LOTE: " & X_Cod_Lote
                                 End If
                             Else
