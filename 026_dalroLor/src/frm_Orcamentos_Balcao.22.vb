@@ -196,7 +196,7 @@ Partial Public Class frm_Orcamentos_Balcao
                     End If
                 End If
 
-                If X_Nome_Venda_Produto Then
+                If X_Nome_Venda_Produto AndAlso Not IsDBNull(.Fields("DS_MATERIAL_NF").Value) Then
                     lbl_Produto.Text = .Fields("DS_MATERIAL_NF").Value
                 Else
                     lbl_Produto.Text = .Fields("DS_MATERIAL").Value

@@ -172,7 +172,7 @@ Partial Public Class frm_Orcamentos_Itens
 
                     End If
 
-                    If X_Nome_Venda_Produto Then
+                    If X_Nome_Venda_Produto AndAlso Not IsDBNull(.Fields.Item("DS_MATERIAL_NF").Value) Then
                         lbl_Produto.Text = .Fields.Item("DS_MATERIAL_NF").Value
                     Else
                         lbl_Produto.Text = .Fields.Item("DS_MATERIAL").Value
