@@ -746,9 +746,9 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
         ' The seller must be flagged X_VENDEDOR and either have no branch list or include the current branch.
         Validar_Codigo(txt_Vendedor, lbl_Vendedor, e, "Vendedor",
                        "SELECT DS_ENTIDADE FROM DBO.TBL_ENTIDADES WHERE CD_ENTIDADE = ? AND X_VENDEDOR = 1" &
-                       " AND (DS_FILIAIS_ACESSO IS NULL OR DS_FILIAIS_ACESSO = ? OR DS_FILIAIS_ACESSO LIKE ? OR DS_FILIAIS_ACESSO LIKE ?)" &
+                       " AND (DS_FILIAIS_ACESSO IS NULL OR DS_FILIAIS_ACESSO = ? OR DS_FILIAIS_ACESSO LIKE ? OR DS_FILIAIS_ACESSO LIKE ? OR DS_FILIAIS_ACESSO LIKE ?)" &
                        Get_Filtro_Entidade_Filial(Me), "Nenhum Vendedor com este Código.",
-                       CStr(Variaveis.Codigo_Filial), "%;" & Variaveis.Codigo_Filial & "%", "%" & Variaveis.Codigo_Filial & ";%")
+                       CStr(Variaveis.Codigo_Filial), "%;" & Variaveis.Codigo_Filial & ";%", Variaveis.Codigo_Filial & ";%", "%;" & Variaveis.Codigo_Filial)
     End Sub
 
     Private Sub btn_Vendedor_Click(sender As System.Object, e As System.EventArgs) Handles btn_Vendedor.Click

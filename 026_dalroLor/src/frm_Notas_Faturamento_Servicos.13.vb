@@ -413,8 +413,9 @@ Partial Public Class frm_Notas_Faturamento_Servicos
                     str_Comando_SQL = "SELECT DS_ENTIDADE, PR_COMISSAO_SERV FROM DBO.TBL_ENTIDADES " &
                                       "WHERE CD_ENTIDADE = " & txt_Vendedor.Text & " AND X_VENDEDOR = 1" &
                                       " AND (DS_FILIAIS_ACESSO IS NULL OR DS_FILIAIS_ACESSO = '" & Variaveis.Codigo_Filial & "'" &
-                                      " OR DS_FILIAIS_ACESSO LIKE '%;" & Variaveis.Codigo_Filial & "%'" &
-                                      " OR DS_FILIAIS_ACESSO LIKE '%" & Variaveis.Codigo_Filial & ";%')" & Get_Filtro_Entidade_Filial(Me)
+                                      " OR DS_FILIAIS_ACESSO LIKE '%;" & Variaveis.Codigo_Filial & ";%'" &
+                                      " OR DS_FILIAIS_ACESSO LIKE '" & Variaveis.Codigo_Filial & ";%'" &
+                                      " OR DS_FILIAIS_ACESSO LIKE '%;" & Variaveis.Codigo_Filial & "')" & Get_Filtro_Entidade_Filial(Me)
 
                     Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod.Name, Name, 0, rec_Recordset, str_Comando_SQL)
 

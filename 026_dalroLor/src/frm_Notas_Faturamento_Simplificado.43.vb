@@ -32,12 +32,12 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                 .CursorLocation = CursorLocationEnum.adUseClient
 
                 ' The salesperson is accepted when DS_FILIAIS_ACESSO is null, equals the branch,
-                ' or contains the branch code next to a ';'. For example, "1;3" matches branch 3
-                ' through '%;3%'.
+                ' or holds the branch code as a whole entry of its ';' list. For example, "1;3" matches
+                ' branch 3, "1;13" does not.
                 xSql = "SELECT DS_ENTIDADE, PR_COMISSAO, CD_ALMOXARIFADO, DS_ALMOXARIFADO " & _
                         "FROM DBO.SEL_VENDEDORES_PESQUISA_SIMPLIFICADA " & _
                         "WHERE CD_ENTIDADE = " & codigoVendedor & " AND X_VENDEDOR = 1" & _
-                        " AND (DS_FILIAIS_ACESSO IS NULL OR DS_FILIAIS_ACESSO = '" & Codigo_Filial & "' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "%' OR DS_FILIAIS_ACESSO LIKE '%" & Codigo_Filial & ";%')" & Get_Filtro_Entidade_Filial(Me)
+                        " AND (DS_FILIAIS_ACESSO IS NULL OR DS_FILIAIS_ACESSO = '" & Codigo_Filial & "' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & ";%' OR DS_FILIAIS_ACESSO LIKE '" & Codigo_Filial & ";%' OR DS_FILIAIS_ACESSO LIKE '%;" & Codigo_Filial & "')" & Get_Filtro_Entidade_Filial(Me)
 
                 Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rs, xSql)
                 xSql = ""
