@@ -103,12 +103,11 @@ Public Class frm_Consulta_Documentos_Fiscais
             ds_Comando_NotaEmitida = "(NR_DOCUMENTO > 0) AND (CD_STATUS = 2)"
             ds_Comando_NotaCompras = "(NR_DOCUMENTO > 0) AND (CD_STATUS = 2)"
 
-            ' Only the end date is tested here. The start date is expected to have been filled by
-            ' its Validating handler; if it is not a date, CDate raises and the Catch reports the
-            ' error without searching. Purchases are filtered on DT_ENTRADA rather than
+            ' The range is applied only when both dates are valid dates (an end date typed alone
+            ' leaves the start blank). Purchases are filtered on DT_ENTRADA rather than
             ' DT_EMISSAO. Dates are written as yyyy-MM-dd so the literal does not depend on the
             ' client's regional format. BETWEEN includes both ends, each at midnight of its day.
-            If IsDate(txt_DtEmissao_Final.Text) = True Then
+            If IsDate(txt_DtEmissao_Inicial.Text) And IsDate(txt_DtEmissao_Final.Text) Then
                 ds_Comando_NotaFaturamento = ds_Comando_NotaFaturamento & " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtEmissao_Inicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtEmissao_Final.Text), "yyyy-MM-dd") & "', 102))"
                 ds_Comando_NotaEmitida = ds_Comando_NotaEmitida & " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtEmissao_Inicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtEmissao_Final.Text), "yyyy-MM-dd") & "', 102))"
                 ds_Comando_NotaCompras = ds_Comando_NotaCompras & " AND (DT_ENTRADA BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtEmissao_Inicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtEmissao_Final.Text), "yyyy-MM-dd") & "', 102))"

@@ -154,19 +154,18 @@ Partial Public Class frm_Financeiro_Manutencao
                               "AND X_SEM_LUCRO = 0 AND X_CARTORIO = 0 AND X_SUSTADO = 0 AND X_PROTESTADO = 0"
         End Select
 
-        ' Whether the final date parses decides if the range is applied. The initial date is
-        ' converted as typed.
-        If IsDate(txt_DtFinal.Text) Then
+        ' The range is applied only when both dates parse.
+        If IsDate(txt_DtInicial.Text) And IsDate(txt_DtFinal.Text) Then
             ' Dates are written as yyyy-MM-dd so the SQL text does not depend on the user's date
             ' format.
             strSQL = strSQL + " AND (DT_VENCIMENTO BETWEEN CONVERT(DATETIME, '" + Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") + "', 102) AND CONVERT(DATETIME, '" + Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") + "', 102))"
         End If
 
-        If IsDate(txt_DtEmissao_Final.Text) Then
+        If IsDate(txt_DtEmissao_Inicial.Text) And IsDate(txt_DtEmissao_Final.Text) Then
             strSQL = strSQL + " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" + Format(CDate(txt_DtEmissao_Inicial.Text), "yyyy-MM-dd") + "', 102) AND CONVERT(DATETIME, '" + Format(CDate(txt_DtEmissao_Final.Text), "yyyy-MM-dd") + "', 102))"
         End If
 
-        If IsDate(txtDtBaixaFinal.Text) Then
+        If IsDate(txtDtBaixaInicial.Text) And IsDate(txtDtBaixaFinal.Text) Then
             strSQL = strSQL + " AND (DT_PAGAMENTO BETWEEN CONVERT(DATETIME, '" + Format(CDate(txtDtBaixaInicial.Text), "yyyy-MM-dd") + "', 102) AND CONVERT(DATETIME, '" + Format(CDate(txtDtBaixaFinal.Text), "yyyy-MM-dd") + "', 102))"
         End If
 

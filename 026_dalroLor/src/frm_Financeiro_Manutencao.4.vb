@@ -104,13 +104,12 @@ Partial Public Class frm_Financeiro_Manutencao
                     WHERE = WHERE & " AND X_LIQUIDACAO_DESCONTO = 0 AND X_PROCEDIMENTO_COBRANCA = 0 AND X_CANCELADO = 0 AND X_CHEQUE_DEVOLVIDO = 0 AND X_SPC = 0 AND X_SERASA = 0 AND X_DESCONTADO = 0 AND X_ENDOSSO = 0 AND X_SEM_LUCRO = 0 AND X_CARTORIO = 0 AND X_SUSTADO = 0 AND X_PROTESTADO = 0"
             End Select
 
-            ' Only the final date is tested. The initial date must also be a valid date, otherwise
-            ' CDate throws and the search ends in the Catch block.
-            If IsDate(txt_DtFinal.Text) Then
+            ' The range is applied only when both dates are valid.
+            If IsDate(txt_DtInicial.Text) And IsDate(txt_DtFinal.Text) Then
                 WHERE = WHERE & " AND (DT_VENCIMENTO BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
-            If IsDate(txt_DtEmissao_Final.Text) Then
+            If IsDate(txt_DtEmissao_Inicial.Text) And IsDate(txt_DtEmissao_Final.Text) Then
                 WHERE = WHERE & " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtEmissao_Inicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtEmissao_Final.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
@@ -273,11 +272,11 @@ Partial Public Class frm_Financeiro_Manutencao
                 End If
             End If
 
-            If IsDate(txt_DtFinal.Text) Then
+            If IsDate(txt_DtInicial.Text) And IsDate(txt_DtFinal.Text) Then
                 WHERE = WHERE & " AND (DT_BOMPARA BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
-            If IsDate(txt_DtEmissao_Final.Text) Then
+            If IsDate(txt_DtEmissao_Inicial.Text) And IsDate(txt_DtEmissao_Final.Text) Then
                 WHERE = WHERE & " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtEmissao_Inicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtEmissao_Final.Text), "yyyy-MM-dd") & "', 102))"
             End If
 

@@ -872,7 +872,7 @@ Public Class frm_NFe_Consulta_Documentos_Destinados
                 results = From Dados_Atuais In results Where Dados_Atuais.xNome Like txt_Emitente.Text
             End If
 
-            If IsDate(txt_DtEmissao_Final.Text) Then
+            If IsDate(txt_DtEmissao_Inicial.Text) And IsDate(txt_DtEmissao_Final.Text) Then
                 results = From Dados_Atuais In results Where Convert.ToDateTime(Dados_Atuais.dEmi) >= Convert.ToDateTime(txt_DtEmissao_Inicial.Text) And Convert.ToDateTime(Dados_Atuais.dEmi) <= Convert.ToDateTime(txt_DtEmissao_Final.Text)
             End If
 

@@ -160,10 +160,9 @@ Public Class frm_Ordem_Servico_Manutencao
 
             End If
 
-            ' Only the final date is tested, yet the initial is converted too. The Validating
-            ' handlers keep both filled: the initial is copied into the final, and an empty final
-            ' takes the initial back.
-            If IsDate(txt_DtEmissao_Final.Text) Then
+            ' The range is applied only when both dates are valid dates: the Validating handlers
+            ' copy the initial into the final, but a final typed alone leaves the initial blank.
+            If IsDate(txt_DtEmissao_Inicial.Text) And IsDate(txt_DtEmissao_Final.Text) Then
 
                 Filtro += " AND " & "(DT_EMISSAO " & "BETWEEN CONVERT(DATETIME, '" + Format(CDate(txt_DtEmissao_Inicial.Text), "yyyy-MM-dd") +
                                                         "', 102) AND CONVERT(DATETIME, '" +
