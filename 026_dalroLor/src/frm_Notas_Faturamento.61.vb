@@ -6,8 +6,6 @@ Imports Mivorio.Empresarial.Utilitarios.Enums.Faturamento
 Partial Public Class frm_Notas_Faturamento
     Inherits System.Windows.Forms.Form
 
-    Private X_Gerou_Parcelas_Duplicata As Boolean = False
-
 #Region "Formulário"
 
     Private Sub frm_Notas_Faturamento_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
@@ -873,8 +871,7 @@ Partial Public Class frm_Notas_Faturamento
 
             Variaveis.frm_Chamou = Me.Name & "_Duplicata"
             Centra_Pesquisa_Sem_Maximizar(frm_Configuracoes_Impressao)
-            Gera_Parcelas_Duplicata()
-            If Not X_Gerou_Parcelas_Duplicata Then Exit Sub
+            If Not Gera_Parcelas_Duplicata() Then Exit Sub
             Variaveis.Ds_Formula_Relatorio = "{TMP_DUPLICATA.CD_LANCAMENTO} = " & CLng(lbl_Cod.Text) & " And " &
                                              "{TMP_DUPLICATA.CD_USUARIO} = " & CLng(Variaveis.Codigo_Usuario)
 
@@ -889,9 +886,8 @@ Partial Public Class frm_Notas_Faturamento
     ''' of TBL_NOTAS_FATURAMENTO_PARCELAS taken from SEL_NOTAS_FATURAMENTO_DUPLICATA, with the amount
     ''' written out in words.
     ''' </summary>
-    Private Sub Gera_Parcelas_Duplicata()
+    Private Function Gera_Parcelas_Duplicata() As Boolean
         Try
-            X_Gerou_Parcelas_Duplicata = True
             frm_Principal.st_Status.Text = "Aguarde... Limpando Tabelas Temporárias."
             Application.DoEvents()
 
@@ -920,11 +916,12 @@ Partial Public Class frm_Notas_Faturamento
             Parcelas.Close()
 
             frm_Principal.st_Status.Text = "Pronto."
+            Return True
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
-            X_Gerou_Parcelas_Duplicata = False
+            Return False
         End Try
-    End Sub
+    End Function
 
 #End Region
 

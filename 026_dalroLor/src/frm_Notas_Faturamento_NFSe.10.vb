@@ -11,8 +11,6 @@ Imports dalroLor.Variaveis
 Partial Public Class frm_Notas_Faturamento_NFSe
     Inherits System.Windows.Forms.Form
 
-    Private X_Gerou_Parcelas_Duplicata As Boolean = False
-
 #Region "Procedures"
 
     ''' <summary>
@@ -212,8 +210,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
 
             frm_Chamou = Me.Name & "_Duplicata"
             Centra_Pesquisa_Sem_Maximizar(frm_Configuracoes_Impressao)
-            Gera_Parcelas_Duplicata()
-            If Not X_Gerou_Parcelas_Duplicata Then Exit Sub
+            If Not Gera_Parcelas_Duplicata() Then Exit Sub
 
             Ds_Formula_Relatorio = "{TMP_DUPLICATA.CD_LANCAMENTO} = " & lbl_Cod.Text & " And {TMP_DUPLICATA.CD_USUARIO} = " & Codigo_Usuario
 
@@ -223,9 +220,8 @@ Partial Public Class frm_Notas_Faturamento_NFSe
         End Try
     End Sub
 
-    Private Sub Gera_Parcelas_Duplicata()
+    Private Function Gera_Parcelas_Duplicata() As Boolean
         Try
-            X_Gerou_Parcelas_Duplicata = True
             Dim X_SQL As String
             Dim Rst_Recordset As New ADODB.Recordset
 
@@ -276,11 +272,12 @@ Partial Public Class frm_Notas_Faturamento_NFSe
 
             Rst_Recordset = Nothing
             frm_Principal.st_Status.Text = "Pronto."
+            Return True
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
-            X_Gerou_Parcelas_Duplicata = False
+            Return False
         End Try
-    End Sub
+    End Function
 
     Private Sub Atualiza_Valor_Extenso_Parcelas()
         Try

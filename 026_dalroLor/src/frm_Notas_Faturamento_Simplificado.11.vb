@@ -519,8 +519,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
             ' Print settings are chosen before the installments are generated. The formula then
             ' restricts the temporary rows to this entry and user.
             Centra_Pesquisa_Sem_Maximizar(frm_Configuracoes_Impressao)
-            Gera_Parcelas_Duplicata()
-            If Not X_Gerou_Parcelas_Duplicata Then Exit Sub
+            If Not Gera_Parcelas_Duplicata() Then Exit Sub
             Variaveis.Ds_Formula_Relatorio = "{TMP_DUPLICATA.CD_LANCAMENTO} = " & lbl_Cod.Text & " And " & _
                                              "{TMP_DUPLICATA.CD_USUARIO} = " & Variaveis.Codigo_Usuario
 

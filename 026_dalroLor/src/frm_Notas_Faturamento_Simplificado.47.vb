@@ -1,8 +1,6 @@
 Partial Public Class frm_Notas_Faturamento_Simplificado
     Inherits System.Windows.Forms.Form
 
-    Private X_Gerou_Parcelas_Duplicata As Boolean = False
-
     ''' <summary>
     ''' The discount typed, as a percentage of the products total (the base the payment method's
     ''' suggested discount is applied to). With no products total the percentage is 0.
@@ -16,9 +14,8 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
     ''' <summary>
     ''' Fills TMP_DUPLICATA with the installments of this entry for the duplicate report.
     ''' </summary>
-    Private Sub Gera_Parcelas_Duplicata()
+    Private Function Gera_Parcelas_Duplicata() As Boolean
         Try
-            X_Gerou_Parcelas_Duplicata = True
             Dim X_SQL As String
             Dim Rst_Recordset As New ADODB.Recordset
 
@@ -69,11 +66,12 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
 
             Rst_Recordset = Nothing
             frm_Principal.st_Status.Text = "Pronto."
+            Return True
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
-            X_Gerou_Parcelas_Duplicata = False
+            Return False
         End Try
-    End Sub
+    End Function
 
 
     ''' <summary>
