@@ -25,30 +25,21 @@ Public Class Filiais_Material_Tests
         Tela_Teste.Executar(
             Sub()
                 Tela_Teste.Principal_Sem_Login()
-                ConexaoBd.CnBanco = New ADODB.Connection
-                ConexaoBd.CnBanco.Open(Tela_Teste.Conexao())
-                Tela_Teste.Traduzir_Comandos(ConexaoBd.CnBanco, Function(Sql) Replace(Replace(Sql, " WITH (NOLOCK)", ""), "DBO.", "", Compare:=CompareMethod.Text))
-                Try
-                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS " & Esquema & " CASCADE")
-                    ConexaoBd.CnBanco.Execute("CREATE SCHEMA " & Esquema)
-                    ConexaoBd.CnBanco.Execute("SET search_path TO " & Esquema)
-                    ConexaoBd.CnBanco.Execute("CREATE TABLE SEL_MATERIAIS (CD_MATERIAL INT, CD_CODBARRA VARCHAR(20), CD_SUBGRUPO INT, " &
+                Tela_Teste.Em_Esquema(Esquema, "CREATE TABLE SEL_MATERIAIS (CD_MATERIAL INT, CD_CODBARRA VARCHAR(20), CD_SUBGRUPO INT, " &
                                               "DS_SUBGRUPO VARCHAR(50), DS_MATERIAL VARCHAR(50), CD_FILIAL_MATERIAL VARCHAR(20)); " &
-                                              "INSERT INTO SEL_MATERIAIS VALUES (5, '7890000000005', 1, 'SUBGRUPO', 'PRODUTO LIMITADO', '" & Lista & "')")
-                    Variaveis.Codigo_Filial = 1
-                    Variaveis.Codigo_Usuario = 1
-                    Variaveis.txt_DescCampo = ""
-                    Using Tela As New frm_Lotes
-                        Dim Produto = Achar(Of TextBox)(Tela, "txt_Produto")
-                        Produto.Text = "5"
-                        Levantar(Produto, "OnValidating", Validacao)
-                        Descricao = Achar(Of Label)(Tela, "lbl_Produto").Text
-                    End Using
-                Finally
-                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS " & Esquema & " CASCADE")
-                    ConexaoBd.CnBanco.Close()
-                    Tela_Teste.Definir_Principal(Nothing)
-                End Try
+                                              "INSERT INTO SEL_MATERIAIS VALUES (5, '7890000000005', 1, 'SUBGRUPO', 'PRODUTO LIMITADO', '" & Lista & "')",
+                    AddressOf Tela_Teste.Sem_Dialeto,
+                    Sub()
+                        Variaveis.Codigo_Filial = 1
+                        Variaveis.Codigo_Usuario = 1
+                        Variaveis.txt_DescCampo = ""
+                        Using Tela As New frm_Lotes
+                            Dim Produto = Achar(Of TextBox)(Tela, "txt_Produto")
+                            Produto.Text = "5"
+                            Levantar(Produto, "OnValidating", Validacao)
+                            Descricao = Achar(Of Label)(Tela, "lbl_Produto").Text
+                        End Using
+                    End Sub)
             End Sub)
         Assert.Equal(Not Aceito, Validacao.Cancel)
         Assert.Equal(Aceito, Descricao = "PRODUTO LIMITADO")

@@ -17,21 +17,12 @@ Public Class NFe_NFSe_Configuracoes_Tests
         Return Tela_Teste.Executar(
             Sub()
                 Tela_Teste.Principal_Sem_Login()
-                ConexaoBd.CnBanco = New ADODB.Connection
-                ConexaoBd.CnBanco.Open(Tela_Teste.Conexao())
-                Tela_Teste.Traduzir_Comandos(ConexaoBd.CnBanco, Function(Sql) Replace(Replace(Sql, " WITH (NOLOCK)", ""), "DBO.", "", Compare:=CompareMethod.Text))
-                Try
-                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS " & Esquema & " CASCADE")
-                    ConexaoBd.CnBanco.Execute("CREATE SCHEMA " & Esquema)
-                    ConexaoBd.CnBanco.Execute("SET search_path TO " & Esquema)
-                    If Tabelas <> "" Then ConexaoBd.CnBanco.Execute(Tabelas)
-                    Variaveis.Codigo_Usuario = 1
-                    Acao()
-                Finally
-                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS " & Esquema & " CASCADE")
-                    ConexaoBd.CnBanco.Close()
-                    Tela_Teste.Definir_Principal(Nothing)
-                End Try
+                Tela_Teste.Em_Esquema(Esquema, "SELECT 1", AddressOf Tela_Teste.Sem_Dialeto,
+                    Sub()
+                        If Tabelas <> "" Then ConexaoBd.CnBanco.Execute(Tabelas)
+                        Variaveis.Codigo_Usuario = 1
+                        Acao()
+                    End Sub)
             End Sub)
     End Function
 

@@ -22,28 +22,19 @@ Public Class NotaFiscal_Entrada_Conferencia_Tests
         Tela_Teste.Executar(
             Sub()
                 Tela_Teste.Principal_Sem_Login()
-                ConexaoBd.CnBanco = New ADODB.Connection
-                ConexaoBd.CnBanco.Open(Tela_Teste.Conexao())
-                Tela_Teste.Traduzir_Comandos(ConexaoBd.CnBanco, Function(Sql) Replace(Replace(Sql, " WITH (NOLOCK)", ""), "DBO.", "", Compare:=CompareMethod.Text))
-                Try
-                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS " & Esquema & " CASCADE")
-                    ConexaoBd.CnBanco.Execute("CREATE SCHEMA " & Esquema)
-                    ConexaoBd.CnBanco.Execute("SET search_path TO " & Esquema)
-                    Using Tela = CType(Activator.CreateInstance(Tipo), Form)
-                        For Each Campo In Campos.Split(";"c)
-                            Tela_Teste.Achar(Of TextBox)(Tela, Campo.Split("="c)(0)).Text = Campo.Split("="c)(1)
-                        Next
-                        Try
-                            Tipo.GetMethod("Gravar", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Tela, {CByte(0)})
-                        Catch ex As TargetInvocationException
-                            Escapou = ex.InnerException
-                        End Try
-                    End Using
-                Finally
-                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS " & Esquema & " CASCADE")
-                    ConexaoBd.CnBanco.Close()
-                    Tela_Teste.Definir_Principal(Nothing)
-                End Try
+                Tela_Teste.Em_Esquema(Esquema, "SELECT 1", AddressOf Tela_Teste.Sem_Dialeto,
+                    Sub()
+                        Using Tela = CType(Activator.CreateInstance(Tipo), Form)
+                            For Each Campo In Campos.Split(";"c)
+                                Tela_Teste.Achar(Of TextBox)(Tela, Campo.Split("="c)(0)).Text = Campo.Split("="c)(1)
+                            Next
+                            Try
+                                Tipo.GetMethod("Gravar", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Tela, {CByte(0)})
+                            Catch ex As TargetInvocationException
+                                Escapou = ex.InnerException
+                            End Try
+                        End Using
+                    End Sub)
             End Sub)
         Assert.Null(Escapou)
     End Sub

@@ -21,22 +21,12 @@ Public Class NotaFiscal_Entrada_Lancamento_Tests
         Return Tela_Teste.Executar(
             Sub()
                 Tela_Teste.Principal_Sem_Login()
-                ConexaoBd.CnBanco = New ADODB.Connection
-                ConexaoBd.CnBanco.Open(Tela_Teste.Conexao())
-                Tela_Teste.Traduzir_Comandos(ConexaoBd.CnBanco, AddressOf Traducao)
-                Try
-                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS " & Esquema & " CASCADE")
-                    ConexaoBd.CnBanco.Execute("CREATE SCHEMA " & Esquema)
-                    ConexaoBd.CnBanco.Execute("SET search_path TO " & Esquema)
-                    ConexaoBd.CnBanco.Execute(Tabelas)
-                    Using Tela As New frm_NotaFiscal_Entrada
-                        Acao(Tela)
-                    End Using
-                Finally
-                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS " & Esquema & " CASCADE")
-                    ConexaoBd.CnBanco.Close()
-                    Tela_Teste.Definir_Principal(Nothing)
-                End Try
+                Tela_Teste.Em_Esquema(Esquema, Tabelas, AddressOf Traducao,
+                    Sub()
+                        Using Tela As New frm_NotaFiscal_Entrada
+                            Acao(Tela)
+                        End Using
+                    End Sub)
             End Sub)
     End Function
 

@@ -19,24 +19,14 @@ Public Class Notas_Faturamento_Emissao_Tests
                 ' which Mono no longer finds once other tests have built screens: it is read again first.
                 System.Configuration.ConfigurationManager.RefreshSection("connectionStrings")
                 Runtime.CompilerServices.RuntimeHelpers.RunClassConstructor(GetType(Funcoes).TypeHandle)
-                ConexaoBd.CnBanco = New ADODB.Connection
-                ConexaoBd.CnBanco.Open(Tela_Teste.Conexao())
-                Tela_Teste.Traduzir_Comandos(ConexaoBd.CnBanco,
+                Tela_Teste.Em_Esquema(Esquema, Tabelas,
                     Function(Sql) If(Sql.TrimStart().StartsWith("SP_TOTAL_NOTAS_FATURAMENTO"), "SELECT 1",
-                                     Replace(Replace(Sql, " WITH (NOLOCK)", ""), "DBO.", "", Compare:=CompareMethod.Text)))
-                Try
-                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS " & Esquema & " CASCADE")
-                    ConexaoBd.CnBanco.Execute("CREATE SCHEMA " & Esquema)
-                    ConexaoBd.CnBanco.Execute("SET search_path TO " & Esquema)
-                    ConexaoBd.CnBanco.Execute(Tabelas)
-                    Variaveis.Codigo_Filial = 1
-                    Variaveis.Codigo_Usuario = 1
-                    Acao()
-                Finally
-                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS " & Esquema & " CASCADE")
-                    ConexaoBd.CnBanco.Close()
-                    Tela_Teste.Definir_Principal(Nothing)
-                End Try
+                                     Tela_Teste.Sem_Dialeto(Sql)),
+                    Sub()
+                        Variaveis.Codigo_Filial = 1
+                        Variaveis.Codigo_Usuario = 1
+                        Acao()
+                    End Sub)
             End Sub)
     End Function
 

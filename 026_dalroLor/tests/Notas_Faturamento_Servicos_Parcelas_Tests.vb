@@ -20,25 +20,15 @@ Public Class Notas_Faturamento_Servicos_Parcelas_Tests
                 Thread.CurrentThread.CurrentCulture = New CultureInfo("pt-BR")
                 Tela_Teste.Principal_Sem_Login()
                 System.Configuration.ConfigurationManager.RefreshSection("connectionStrings")
-                ConexaoBd.CnBanco = New ADODB.Connection
-                ConexaoBd.CnBanco.Open(Tela_Teste.Conexao())
-                Tela_Teste.Traduzir_Comandos(ConexaoBd.CnBanco,
+                Tela_Teste.Em_Esquema(Esquema, Tabelas,
                     Function(Sql) Regex.Replace(Regex.Replace(Replace(Replace(Replace(Sql, " WITH (NOLOCK)", ""), "';' + ", "';' || "), " + ';'", " || ';'"),
-                                                              "\bDBO\.", "", RegexOptions.IgnoreCase), "\bISNULL\(", "COALESCE(", RegexOptions.IgnoreCase))
-                Try
-                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS " & Esquema & " CASCADE")
-                    ConexaoBd.CnBanco.Execute("CREATE SCHEMA " & Esquema)
-                    ConexaoBd.CnBanco.Execute("SET search_path TO " & Esquema)
-                    ConexaoBd.CnBanco.Execute(Tabelas)
-                    Variaveis.Codigo_Empresa = 1
-                    Variaveis.Codigo_Filial = 1
-                    Variaveis.Codigo_Usuario = 1
-                    Acao()
-                Finally
-                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS " & Esquema & " CASCADE")
-                    ConexaoBd.CnBanco.Close()
-                    Tela_Teste.Definir_Principal(Nothing)
-                End Try
+                                                              "\bDBO\.", "", RegexOptions.IgnoreCase), "\bISNULL\(", "COALESCE(", RegexOptions.IgnoreCase),
+                    Sub()
+                        Variaveis.Codigo_Empresa = 1
+                        Variaveis.Codigo_Filial = 1
+                        Variaveis.Codigo_Usuario = 1
+                        Acao()
+                    End Sub)
             End Sub)
     End Function
 

@@ -16,23 +16,13 @@ Public Class Notas_Faturamento_Simplificado_Tests
                 Tela_Teste.Principal_Sem_Login()
                 System.Configuration.ConfigurationManager.RefreshSection("connectionStrings")
                 Runtime.CompilerServices.RuntimeHelpers.RunClassConstructor(GetType(Funcoes).TypeHandle)
-                ConexaoBd.CnBanco = New ADODB.Connection
-                ConexaoBd.CnBanco.Open(Tela_Teste.Conexao())
-                Tela_Teste.Traduzir_Comandos(ConexaoBd.CnBanco, Function(Sql) Replace(Sql, "DBO.", "", Compare:=CompareMethod.Text))
-                Try
-                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS " & Esquema & " CASCADE")
-                    ConexaoBd.CnBanco.Execute("CREATE SCHEMA " & Esquema)
-                    ConexaoBd.CnBanco.Execute("SET search_path TO " & Esquema)
-                    ConexaoBd.CnBanco.Execute(Tabelas)
-                    Variaveis.Codigo_Empresa = 1
-                    Variaveis.Codigo_Filial = 1
-                    Variaveis.Codigo_Usuario = 1
-                    Acao()
-                Finally
-                    ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS " & Esquema & " CASCADE")
-                    ConexaoBd.CnBanco.Close()
-                    Tela_Teste.Definir_Principal(Nothing)
-                End Try
+                Tela_Teste.Em_Esquema(Esquema, Tabelas, Function(Sql) Replace(Sql, "DBO.", "", Compare:=CompareMethod.Text),
+                    Sub()
+                        Variaveis.Codigo_Empresa = 1
+                        Variaveis.Codigo_Filial = 1
+                        Variaveis.Codigo_Usuario = 1
+                        Acao()
+                    End Sub)
             End Sub)
     End Function
 

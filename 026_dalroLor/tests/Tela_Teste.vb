@@ -97,6 +97,32 @@ Friend Module Tela_Teste
     End Function
 
     ''' <summary>
+    ''' Runs Acao on a new connection (CnBanco) to schema Esquema of the test database, which is made anew and filled
+    ''' by Tabelas first and dropped after; each command goes through Traducao before PostgreSQL runs it.
+    ''' </summary>
+    Public Sub Em_Esquema(Esquema As String, Tabelas As String, Traducao As Func(Of String, String), Acao As Action)
+        ConexaoBd.CnBanco = New ADODB.Connection
+        ConexaoBd.CnBanco.Open(Conexao())
+        Traduzir_Comandos(ConexaoBd.CnBanco, Traducao)
+        Try
+            ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS " & Esquema & " CASCADE")
+            ConexaoBd.CnBanco.Execute("CREATE SCHEMA " & Esquema)
+            ConexaoBd.CnBanco.Execute("SET search_path TO " & Esquema)
+            ConexaoBd.CnBanco.Execute(Tabelas)
+            Acao()
+        Finally
+            ConexaoBd.CnBanco.Execute("DROP SCHEMA IF EXISTS " & Esquema & " CASCADE")
+            ConexaoBd.CnBanco.Close()
+            Definir_Principal(Nothing)
+        End Try
+    End Sub
+
+    ''' <summary>SQL Server's dialect as most screens write it, for PostgreSQL: no " WITH (NOLOCK)" hint, no DBO. prefix.</summary>
+    Public Function Sem_Dialeto(Sql As String) As String
+        Return Replace(Replace(Sql, " WITH (NOLOCK)", ""), "DBO.", "", Compare:=CompareMethod.Text)
+    End Function
+
+    ''' <summary>
     ''' Hands every command of an open connection through Traducao before PostgreSQL runs it: the program writes
     ''' SQL Server's dialect (the " WITH (NOLOCK)" hint Abrir_RecordSet adds, dbo-qualified names, @@IDENTITY).
     ''' </summary>
