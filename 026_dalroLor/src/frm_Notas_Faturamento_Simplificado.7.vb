@@ -253,7 +253,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
 
             Call RecalcularFcpItensNota(LongValue(TbNotaFaturamento.Fields("CD_LANCAMENTO"), 0), txt_Cliente.Text, False)
 
-            _reformaTributariaServico.CalcularTotaisCabecalho("TBL_NOTAS_FATURAMENTO", txt_Codigo.Text, txt_Cliente.Text)
+            _reformaTributariaServico.CalcularTotaisCabecalho("TBL_NOTAS_FATURAMENTO", TbNotaFaturamento.Fields("CD_LANCAMENTO").Value.ToString(), txt_Cliente.Text)
 
             If Not IsNumeric(lbl_Cod.Text) Then
                 lbl_Cod.Text = TbNotaFaturamento.Fields("CD_LANCAMENTO").Value
@@ -319,8 +319,8 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
 
     Private Sub atualizarNrChaveNfe()
 
+        Dim TbNota As New ADODB.Recordset
         Try
-            Dim TbNota As New ADODB.Recordset
 
             Dim Ssql As String = "SELECT NR_CPFCNPJ_CLIENTE, NR_DOCUMENTO, VL_TOTAL, VL_BASE_ICMS, VL_ICMS FROM DBO.SEL_NOTAS_FATURAMENTO WHERE (CD_LANCAMENTO = " & Codigo_Pesquisado & ")"
 
@@ -337,6 +337,8 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & _
                             "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            If TbNota.State = 1 Then TbNota.Close()
         End Try
 
     End Sub
