@@ -72,6 +72,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                 ' When no row is found, the method stops here and the screen keeps whatever it
                 ' showed before.
                 If .RecordCount = 0 Then
+                    Loading_Principal(False)
                     Exit Sub
                 End If
                 ' These four fields are read without a DBNull check. The controls below check each
@@ -225,9 +226,10 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                     End If
 
                     MsgBox("Nenhuma Série de Nota Fiscal esta Vinculada para a Filial Atual.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
-                    ' Me.Close does not leave this method, so the lines below it still run on the
-                    ' closing form.
+                    ' Me.Close does not leave this method, so it exits explicitly after closing.
+                    Loading_Principal(False)
                     Me.Close()
+                    Exit Sub
 
                 End If
                 'HABILITA BARRA DE BOTOES
