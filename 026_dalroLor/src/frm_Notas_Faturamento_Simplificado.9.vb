@@ -53,7 +53,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
 
             If ctlControl.GetType.ToString = "System.Windows.Forms.Label" Then
                 If bool = True Then
-                    ctlControl.ForeColor = System.Drawing.SystemColors.Window
+                    ctlControl.ForeColor = System.Drawing.SystemColors.ControlText
                 End If
             End If
         Next
