@@ -731,6 +731,11 @@ Partial Public Class frm_Orcamentos
                   MsgBox("Natureza do Estoque do Serviço: " & X_Rst_AliquotaImpostos.Fields.Item("DS_MATERIAL").Value & " não está Configurado no Cadastro de Serviços!" & vbCrLf &
                         "Favor Verificar Configurações.", vbOKOnly + vbExclamation, My.Application.Info.Title)
 
+                  Executar_Consulta("DELETE FROM DBO.TBL_PEDIDOS_ITENS_NUMEROS_SERIE WHERE CD_PEDIDO = ?", Str_Codigo_Pedido_Gerado)
+                  Executar_Consulta("DELETE FROM DBO.TBL_PEDIDOS_ITENS WHERE CD_PEDIDO = ?", Str_Codigo_Pedido_Gerado)
+                  Executar_Consulta("DELETE FROM DBO.TBL_PEDIDOS_SERVICOS WHERE CD_PEDIDO = ?", Str_Codigo_Pedido_Gerado)
+                  Executar_Consulta("DELETE FROM DBO.TBL_PEDIDOS WHERE CD_PEDIDO = ?", Str_Codigo_Pedido_Gerado)
+
                   X_Rst_AliquotaImpostos.Close()
 
                   X_Rst_Verifica_Natureza_Estoque = Nothing
@@ -811,6 +816,8 @@ Partial Public Class frm_Orcamentos
               Else
 
                 Str_Redução_ICMS = Funcoes.Validar_Reducao(Me, X_Rst_AliquotaImpostos.Fields.Item("CD_MATERIAL").Value, Str_Redução_ICMS)
+                Str_Margem_ST = 0
+                Str_FCP_ST = 0
 
               End If
 
@@ -820,6 +827,11 @@ Partial Public Class frm_Orcamentos
 
               MsgBox("Natureza do Estoque do Produto: " & X_Rst_AliquotaImpostos.Fields.Item("DS_MATERIAL").Value & " não está Configurado no Cadastro de Produtos!" & vbCrLf &
                         "Favor Verificar Configurações [Menu / Estoque / Cadastros / Produtos].", vbOKOnly + vbExclamation, My.Application.Info.Title)
+
+              Executar_Consulta("DELETE FROM DBO.TBL_PEDIDOS_ITENS_NUMEROS_SERIE WHERE CD_PEDIDO = ?", Str_Codigo_Pedido_Gerado)
+              Executar_Consulta("DELETE FROM DBO.TBL_PEDIDOS_ITENS WHERE CD_PEDIDO = ?", Str_Codigo_Pedido_Gerado)
+              Executar_Consulta("DELETE FROM DBO.TBL_PEDIDOS_SERVICOS WHERE CD_PEDIDO = ?", Str_Codigo_Pedido_Gerado)
+              Executar_Consulta("DELETE FROM DBO.TBL_PEDIDOS WHERE CD_PEDIDO = ?", Str_Codigo_Pedido_Gerado)
 
               X_Rst_AliquotaImpostos.Close()
 
@@ -1079,9 +1091,13 @@ Partial Public Class frm_Orcamentos
 
                 Application.DoEvents()
 
-                ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_ORCAMENTOS SET CD_STATUS = 2 WHERE CD_ORCAMENTO =  " & Str_Importacao)
+                If X_Finalizar_Orcamento_Gerar_Pedido Then
 
-                Procedures.GravarMD5($"CD_ORCAMENTO = {Str_Importacao}", "TBL_ORCAMENTOS", "")
+                  ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_ORCAMENTOS SET CD_STATUS = 2 WHERE CD_ORCAMENTO =  " & Str_Importacao)
+
+                  Procedures.GravarMD5($"CD_ORCAMENTO = {Str_Importacao}", "TBL_ORCAMENTOS", "")
+
+                End If
 
                 If txt_VlDesconto.Text > 0 Then
 
