@@ -265,7 +265,7 @@ Partial Public Class frm_Orcamentos
                             frm_Principal.st_Status.Text = "Aguarde... Atualizando Impostos."
                             Application.DoEvents()
 
-                            CnBanco.Execute("EXEC SP_CALCULA_IMPOSTOS_PEDIDOS_SERVICOS " & Numero_Pedido_Gerado & ", " & Numero_Item_Pedido_Gerado & ", " & Cd_Cme_Duf_Pedido & ", " & RecordSet_Servicos.Fields("CD_MATERIAL").Value)
+                            CnBanco.Execute("EXEC SP_CALCULA_IMPOSTOS_PEDIDOS_SERVICOS " & Numero_Pedido_Gerado & ", " & (Numero_Item_Pedido_Gerado - 1) & ", " & Cd_Cme_Duf_Pedido & ", " & RecordSet_Servicos.Fields("CD_MATERIAL").Value)
 
                         End If
 
@@ -354,6 +354,8 @@ Partial Public Class frm_Orcamentos
 
             Busca_UF_Cliente_Orcamentos = RecordSet.Fields("DS_UF").Value
 
+            RecordSet.Close()
+
         Catch ex As System.Exception
 
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
@@ -390,6 +392,8 @@ Partial Public Class frm_Orcamentos
             Ds_Select = String.Empty
 
             Busca_UF_Filial_Orcamentos = RecordSet.Fields("DS_UF").Value
+
+            RecordSet.Close()
 
         Catch ex As System.Exception
 
