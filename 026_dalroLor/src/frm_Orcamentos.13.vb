@@ -361,6 +361,9 @@ Partial Public Class frm_Orcamentos
                                 MsgBox("Natureza do Estoque do Produto: " & rsNotas.Fields("DS_MATERIAL").Value & " não está Configurado no Cadastro de Produtos!" + vbNewLine + "Favor Verificar Configurações [Menu / Estoque / Cadastros / Produtos].", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                                 rsNotas.Close()
                                 rsNotas = Nothing
+                                Executar_Consulta("DELETE FROM DBO.TBL_NOTAS_FATURAMENTO_ITENS WHERE CD_LANCAMENTO = ?", CLng(cd_lancamento_nota))
+                                Executar_Consulta("DELETE FROM DBO.TBL_NOTAS_FATURAMENTO_SERVICOS WHERE CD_LANCAMENTO = ?", CLng(cd_lancamento_nota))
+                                Executar_Consulta("DELETE FROM DBO.TBL_NOTAS_FATURAMENTO WHERE CD_LANCAMENTO = ?", CLng(cd_lancamento_nota))
                                 Exit Sub
                             End If
 
@@ -647,7 +650,7 @@ Partial Public Class frm_Orcamentos
                 MsgBox(Mensagem_Final, MsgBoxStyle.Information + MsgBoxStyle.OkOnly, My.Application.Info.Title)
             End If
 
-            Procedures.GravarMD5($"CD_LANCAMENTO = {lbl_Cod.Text}", "TBL_NOTAS_FATURAMENTO")
+            Procedures.GravarMD5($"CD_LANCAMENTO = {cd_lancamento_nota}", "TBL_NOTAS_FATURAMENTO")
 
             Codigo_Pesquisado = lbl_Cod.Text
             Call Localizar()
