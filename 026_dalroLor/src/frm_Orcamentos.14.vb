@@ -201,6 +201,7 @@ Partial Public Class frm_Orcamentos
             ' below uses it, so it is read right after Update.
             Cd_Nota_Faturamento = Rst.Fields("CD_LANCAMENTO").Value
 
+            Rst.Close()
             Rst = Nothing
 
             'fim
@@ -369,12 +370,12 @@ Partial Public Class frm_Orcamentos
 
                             ' The item number advances only after a service row is written, so
                             ' invoice items run 1, 2, 3 with no gaps for skipped rows.
-                            inos_Servicos += 1
 
 
                             frm_Principal.st_Status.Text = "Aguarde... Atualizando Impostos."
                             Application.DoEvents()
                             CnBanco.Execute("EXEC SP_CALCULA_IMPOSTOS_NOTAS_FATURAMENTO_SERVICOS " & Cd_Nota_Faturamento & ", " & inos_Servicos & ", " & Cd_Natureza & ", " & Rst_NFItens.Fields("CD_MATERIAL").Value)
+                            inos_Servicos += 1
 
                         End If
 
