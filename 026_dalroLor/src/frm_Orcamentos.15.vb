@@ -47,6 +47,7 @@ Partial Public Class frm_Orcamentos
                 '
                 ' Grava a Ordem de Producao.
                 '
+                Dim listaProdutosCustosAgregados As New System.Collections.Generic.List(Of Integer)
                 Dim objOrdemProducao_Produto_Produzido As New ADODB.Recordset
                 With objOrdemProducao_Produto_Produzido
                     .ActiveConnection = ConexaoBd.CnBanco
@@ -87,7 +88,7 @@ Partial Public Class frm_Orcamentos
                                                          "GETDATE(), " &
                                                          "  GETDATE(), " & IIf(IsDBNull(.Fields("CD_ALMOXARIFADO").Value), "NULL", .Fields("CD_ALMOXARIFADO").Value) & " )", , -1)
                             If MsgBox("Gerar Custos Agregados?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = vbYes Then
-                                GravarCustosAgregadosAutomatico(CInt(strOrdemProducao), CInt(.Fields("CD_MATERIAL").Value))
+                                listaProdutosCustosAgregados.Add(CInt(.Fields("CD_MATERIAL").Value))
                             End If
                             intCountRegistros += 1
                             .MoveNext()
@@ -161,7 +162,7 @@ Partial Public Class frm_Orcamentos
                                                 Dim strValorAlmoxarifado As String = ""
 
                                                 If Me.X_Usa_Controle_Almoxarifado = True Then
-                                                    strValorAlmoxarifado = .Fields("CD_ALMOXARIFADO").Value
+                                                    strValorAlmoxarifado = .Fields("CD_ALMOXARIFADO").Value & ""
                                                 End If
 
                                                 ConexaoBd.CnBanco.Execute("INSERT INTO DBO.TBL_ORDEM_PRODUCAO_CONSUMO ( " &
@@ -206,6 +207,9 @@ Partial Public Class frm_Orcamentos
                         MsgBox("Nenhum Produto de Consumo foi Lançado para Ordem de Produção.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                     End If
                 End If
+                For Each intCodigoProdutoCusto As Integer In listaProdutosCustosAgregados
+                    GravarCustosAgregadosAutomatico(CInt(strOrdemProducao), intCodigoProdutoCusto)
+                Next
             End If
             If Transacao_Finalizar(Me) = False Then Exit Sub
             Dim strMsg As String = (("Ordem de Produção Gerado com Sucesso." + vbCrLf) + "Código da Ordem de Produção: ") + strOrdemProducao
