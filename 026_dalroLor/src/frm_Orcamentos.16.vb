@@ -40,6 +40,8 @@ Partial Public Class frm_Orcamentos
                             txt_PrDesconto.Text = 0
                             txt_VlDesconto.Text = 0
                             Formata_Campos()
+                            TbClientes.Close()
+                            frm_Principal.st_Status.Text = "Pronto."
                             Exit Sub
                         End If
                     End If
@@ -91,6 +93,8 @@ Partial Public Class frm_Orcamentos
                                             Cd_Usuario_Autorizou = ""
                                             txt_PrDesconto.Focus()
                                             Formata_Campos()
+                                            TbClientes.Close()
+                                            frm_Principal.st_Status.Text = "Pronto."
 
                                             Exit Sub
                                         Else
@@ -135,13 +139,17 @@ Partial Public Class frm_Orcamentos
                                         If X_Autorizou_Credito = False Then
                                             txt_PrDesconto.Text = 0
                                             txt_VlDesconto.Text = 0
+                                            Cd_Usuario_Autorizou = ""
                                             txt_PrDesconto.Focus()
                                             Formata_Campos()
+                                            TbClientes.Close()
+                                            frm_Principal.st_Status.Text = "Pronto."
 
                                             Exit Sub
                                         Else
                                             TbOrcamentos.Requery()
                                             lbl_UsuarioAutorizou_Credito.Text = TbOrcamentos.Fields("DS_USUARIO_AUTORIZOU").Value
+                                            Cd_Usuario_Autorizou = TbOrcamentos.Fields("CD_USUARIO_AUTORIZOU").Value
                                         End If
                                     End If
                                 End If
@@ -261,6 +269,8 @@ Partial Public Class frm_Orcamentos
             Localizar()
 
             Carrega_Totais_NF()
+
+            X_Retorno = True
 
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
