@@ -143,7 +143,7 @@ Partial Public Class frm_Orcamentos
                     cnBanco.Execute("UPDATE TBL_ORCAMENTOS_ITENS SET VL_UNITARIO = " & Replace(Vl_Unitario_Com_FrPagto, ",", ".") & ", VL_TOTAL = " & Replace(Vl_Total, ",", ".") & " WHERE CD_ORCAMENTO = " & Tb_ItensOrcamentos!CD_ORCAMENTO.Value & " AND CD_ITEM =" & Tb_ItensOrcamentos!CD_ITEM.Value & " AND CD_MATERIAL = " & Tb_ItensOrcamentos!CD_MATERIAL.Value)
 
                     '### Chama a Funçao que Grava o Log em Tabela - Passando o Codigo do Cadastro Pai
-                    Gravar_Log_Manual(Tb_ItensOrcamentos!CD_ID.Value, "TBL_ORCAMENTOS_ITENS", "txt_VlUnitario", CStr(Vl_Unitario), CStr(Tb_ItensOrcamentos!VL_UNITARIO.Value), Me)
+                    Gravar_Log_Manual(Tb_ItensOrcamentos!CD_ID.Value, "TBL_ORCAMENTOS_ITENS", "txt_VlUnitario", CStr(Vl_Unitario_Com_FrPagto), CStr(Tb_ItensOrcamentos!VL_UNITARIO.Value), Me)
 
                     '### Somatoria NF
                     cnBanco.Execute("SP_TOTAL_ORCAMENTOS " & Tb_ItensOrcamentos!CD_ORCAMENTO.Value)
@@ -177,6 +177,8 @@ Partial Public Class frm_Orcamentos
 
             Localizar()
             Carrega_Totais_NF()
+
+            Atualizar_Valor_Unitario_Com_Base_Valor_Unitario_Venda_Cad_Produto = True
         Catch ex As Exception
             ' Items repriced before an exception keep their new values, because each UPDATE runs
             ' on its own and nothing here undoes them.
