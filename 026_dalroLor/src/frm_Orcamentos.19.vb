@@ -12,15 +12,15 @@ Partial Public Class frm_Orcamentos
 
     Private Sub txt_Cliente_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Cliente.Validating
         Try
+            'Sai se o Conteudo não Foir Alterado
+            If txt_Cliente.Text = Variaveis.txt_DescCampo Then Exit Sub
+
             'Atualiza valores Gravados
             If IsNumeric(Variaveis.txt_DescCampo) Then
                 Dim X_Fantasia As String = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name,
                     Me.Name, "DS_FANTASIA", "DBO.SEL_CLIENTES", "CD_ENTIDADE = " & Variaveis.txt_DescCampo, "", "")
                 txt_OBS.Text = Replace(txt_OBS.Text, "Cliente: " & Variaveis.txt_DescCampo & " - " & X_Fantasia, "")
             End If
-
-            'Sai se o Conteudo não Foir Alterado
-            If txt_Cliente.Text = Variaveis.txt_DescCampo Then Exit Sub
 
             'Numerico ?
             If IsNumeric(txt_Cliente.Text) Then
@@ -50,6 +50,7 @@ Partial Public Class frm_Orcamentos
                                      & " FROM DBO.SEL_CLIENTES" _
                                      & " WHERE " & sqlFiltro
 
+                Try
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst_Pesq, sqlSelect)
                 'TI-3130 - Fim
 
@@ -98,7 +99,9 @@ Partial Public Class frm_Orcamentos
 
                 End If
 
-                Rst_Pesq.Close()
+                Finally
+                    If Rst_Pesq.State = ObjectStateEnum.adStateOpen Then Rst_Pesq.Close()
+                End Try
                 Rst_Pesq = Nothing
 
             ElseIf txt_Cliente.Text <> "" Then
@@ -273,10 +276,12 @@ Partial Public Class frm_Orcamentos
                                   System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                     e.Cancel = True
                     txt_Transportador.Focus()
+                    Rst_Pesq.Close()
                     Exit Sub
                 Else
                     If Rst_Pesq("X_ATIVO").Value = 0 Then
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Transportador, "Transportador não está ativo", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
+                        e.Cancel = True
                         txt_Transportador.Focus()
                     Else
                         lbl_Transportador.Text = Rst_Pesq("DS_ENTIDADE").Value
