@@ -38,8 +38,9 @@ Partial Public Class frm_Orcamentos
             ' code in the field.
             If Not String.IsNullOrEmpty(txt_FrPagto.Text) Then
                 ValidarRegrasFormaPagamento()
-                ' Existing payments are deleted and the discount is zeroed whenever a code is
-                ' present. This includes the case where the validation put the previous code back.
+                ' Existing payments are deleted and the discount is zeroed only when the code
+                ' differs from the previous one, so a code put back by the validation keeps them.
+                If txt_FrPagto.Text = txt_DescCampo Then Exit Sub
                 ExcluirPagamentos()
                 txt_PrDesconto.Text = 0
                 txt_VlDesconto.Text = 0
