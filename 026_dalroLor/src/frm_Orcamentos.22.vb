@@ -38,13 +38,13 @@ Partial Public Class frm_Orcamentos
 
                 If .RecordCount > 0 Then
 
-                    If Not IsDBNull(.Fields("CD_TABELA_PRECO").Value) AndAlso Not IsDBNull(.Fields("CD_TABELA_PRECO").Value) Then
+                    If Not IsDBNull(.Fields("CD_TABELA_PRECO").Value) Then
                         ' An inactive price list, or one with no row (defaults to False), clears
                         ' the price list fields instead of filling them.
                         Dim xAtv As Boolean = retornarValorConsulta(Of Boolean)($"SELECT X_ATIVO FROM TBL_TABELA_PRECOS WHERE CD_TABELA_PRECO = {Rst_Clientes.Fields("CD_TABELA_PRECO").Value}", False, False)
                         If xAtv Then
                             txt_Tabela_Preco.Text = .Fields("CD_TABELA_PRECO").Value
-                            lbl_Tabela_Preco.Text = .Fields("DS_TABELA_PRECO").Value
+                            lbl_Tabela_Preco.Text = .Fields("DS_TABELA_PRECO").Value & ""
                         Else
                             txt_Tabela_Preco.Text = ""
                             lbl_Tabela_Preco.Text = ""
@@ -194,7 +194,11 @@ Partial Public Class frm_Orcamentos
 
                         With Rst_Vendedor
 
-                            lbl_Vendedor_Indicador_Venda.Text = .Fields("DS_ENTIDADE").Value
+                            If .RecordCount > 0 Then
+                                lbl_Vendedor_Indicador_Venda.Text = .Fields("DS_ENTIDADE").Value
+                            Else
+                                lbl_Vendedor_Indicador_Venda.Text = ""
+                            End If
                             .Close()
 
                         End With
@@ -275,7 +279,7 @@ Partial Public Class frm_Orcamentos
 
                         With Rst_Transportadora
 
-                            If IsDBNull(.Fields("DS_ENTIDADE").Value) = False Then
+                            If .RecordCount > 0 AndAlso IsDBNull(.Fields("DS_ENTIDADE").Value) = False Then
                                 lbl_Transportador.Text = .Fields("DS_ENTIDADE").Value
                             Else
                                 lbl_Transportador.Text = ""
