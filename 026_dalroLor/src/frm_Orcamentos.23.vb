@@ -57,6 +57,9 @@ Partial Public Class frm_Orcamentos
                 MsgBox("Atenção! Ordem de Serviço já Gerada com essa Nota!" & vbNewLine &
                        "Código do Lançamento da Ordem de Serviço: " & TRS.Fields("CD_ORDEM").Value, MsgBoxStyle.Exclamation, My.Application.Info.Title)
 
+                TRS.Close()
+                TRS = Nothing
+
                 Exit Sub
 
             End If
