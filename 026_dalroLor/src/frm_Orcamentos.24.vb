@@ -26,7 +26,7 @@ Partial Public Class frm_Orcamentos
 
             Return Repositorio.BuscarPorQuery(Of Integer)(sql.ToString())
         Catch ex As Exception
-            Throw New Exception
+            Throw
         End Try
     End Function
 
@@ -91,6 +91,7 @@ Partial Public Class frm_Orcamentos
 
             Call Loading_Inicia(False)
             If Not Transacao_Iniciar(Me) Then
+                Call Loading_Fim(False)
                 Exit Sub
             End If
 
@@ -135,6 +136,7 @@ Partial Public Class frm_Orcamentos
 
                 StSql = "SELECT CD_ITEM, CD_SERVICO, DS_SERVICO, DS_UNIDADE, DS_OBS, NR_QUANTIDADE, VL_UNITARIO, VL_TOTAL FROM DBO.SEL_ORCAMENTOS_SERVICOS WHERE CD_ORCAMENTO = " & lbl_Cod.Text
                 .Open(StSql, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockReadOnly)
+                Try
 
                 StSql = String.Empty
 
@@ -147,7 +149,9 @@ Partial Public Class frm_Orcamentos
                             frm_Principal.st_Status.Text = "Aguarde Gerando Cabecalho OS."
                             Application.DoEvents()
 
-                            ConexaoBd.CnBanco.Execute("INSERT INTO DBO.TBL_ORDEM_SERVICO(" & _
+                            Dim Cmd_Cabecalho As New ADODB.Command
+                            Cmd_Cabecalho.ActiveConnection = ConexaoBd.CnBanco
+                            Cmd_Cabecalho.CommandText = "INSERT INTO DBO.TBL_ORDEM_SERVICO(" & _
                                                     "CD_EMPRESA, CD_FILIAL, " & _
                                                     "    CD_USUARIO,              " & _
                                                     "CD_USUARIOAT,           " & _
@@ -178,10 +182,12 @@ Partial Public Class frm_Orcamentos
                                                     "DS_ENTIDADE, " & _
                                                     "DS_OBS, " & _
                                                     "1 AS NR_TELEFONE, " & _
-                                                    "VL_TOTAL, " & _
+                                                    "? AS VL_TOTAL, " & _
                                                     "CD_ORCAMENTO, " & _
                                                     "ISNULL(VL_COTACAO, 1) " & _
-                                                    "FROM DBO.SEL_ORCAMENTOS WHERE CD_ORCAMENTO = " & lbl_Cod.Text)
+                                                    "FROM DBO.SEL_ORCAMENTOS WHERE CD_ORCAMENTO = " & lbl_Cod.Text
+                            Cmd_Cabecalho.Parameters.Append(Cmd_Cabecalho.CreateParameter("VL_TOTAL", ADODB.DataTypeEnum.adDouble, ADODB.ParameterDirectionEnum.adParamInput, , CDbl(RstServicoOrc.Fields("VL_UNITARIO").Value)))
+                            Cmd_Cabecalho.Execute()
 
                             Proxima_Ordem = Busca_Identity("TBL_ORDEM_SERVICO")
 
@@ -224,15 +230,19 @@ Partial Public Class frm_Orcamentos
                                                                ")")
 
 
+                            Call GravarMD5($"CD_ORDEM = {Proxima_Ordem}", "TBL_ORDEM_SERVICO_SERVICOS", "")
+
                         Next Qtde_ServOrc
                         .MoveNext()
                     Loop
                 End If
+                Finally
                 .Close()
+                End Try
             End With
 
             Call GravarMD5($"CD_ORDEM = {Proxima_Ordem}", "TBL_ORDEM_SERVICO", "")
-            Call GravarMD5($"CD_ORDEM = {Proxima_Ordem}", "TBL_ORDEM_SERVICO_SERVICO", "")
+            Call GravarMD5($"CD_ORDEM = {Proxima_Ordem}", "TBL_ORDEM_SERVICO_SERVICOS", "")
 
             RstServicoOrc = Nothing
 
