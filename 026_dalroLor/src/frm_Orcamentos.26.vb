@@ -249,6 +249,14 @@ Partial Public Class frm_Orcamentos
                             End If
 
                             Call CentraMDIFilho(frm_Principal, frm_Ordem_Servico_Simplificado, 1)
+
+                        Case Else    ' QUALQUER OUTRO NUMERO - COMPLETA PADRAO
+
+                            If frm_Ordem_Servico.IsDisposed = False Then
+                                frm_Ordem_Servico.Dispose()
+                            End If
+
+                            Call CentraMDIFilho(frm_Principal, frm_Ordem_Servico, 1)
                     End Select
 
                 Else
