@@ -184,6 +184,7 @@ Partial Public Class frm_Orcamentos
                     End While
 
                     comando = String.Empty
+                    Try
                     If .RecordCount = 0 Then
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Tipo_Orcamento, "Nenhum Registro com este Código")
                         e.Cancel = True
@@ -198,7 +199,9 @@ Partial Public Class frm_Orcamentos
 
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Tipo_Orcamento, "")
                     End If
-                    .Close()
+                    Finally
+                        If .State <> ObjectStateEnum.adStateClosed Then .Close()
+                    End Try
                 End With
                 Rst_Dados = Nothing
             Else
