@@ -49,7 +49,7 @@ Partial Public Class frm_Orcamentos
             Lista_Oc = Split(txt_NrOrdemCompra.Text, ";")
 
             For I As Long = 0 To Lista_Oc.Length - 1
-                Oc_Atual = Lista_Oc(I)
+                Oc_Atual = Trim(Lista_Oc(I))
 
                 If Trim(Oc_Atual) <> "" Then
                     ' Quotes are doubled so an order number containing an apostrophe stays inside
@@ -63,15 +63,17 @@ Partial Public Class frm_Orcamentos
                         ' server-side cursor can report -1.
                         .CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
-                        ' AND binds tighter than OR, so each of the three branches keeps its own
+                        ' AND binds tighter than OR, so each of the four branches keeps its own
                         ' CD_ENTIDADE filter. A stored value matches when it equals the order
-                        ' number, starts with it followed by ";", or ends with ";" followed by it.
+                        ' number, starts with it followed by ";", ends with ";" followed by it,
+                        ' or holds it between two ";".
                         ' For example, searching "B" matches stored "B", "B;C" and "A;B".
                         SQL = "SELECT CD_ORCAMENTO, NR_ORDEM_COMPRA " &
                                  " FROM DBO.TBL_ORCAMENTOS " &
                                  "WHERE NR_ORDEM_COMPRA = '" & Oc_Sql & "' AND (CD_ENTIDADE = " & Cd_Entidade & ") OR " &
                                  " NR_ORDEM_COMPRA LIKE '" & Oc_Sql & ";%' AND (CD_ENTIDADE = " & Cd_Entidade & ") OR " &
-                                 " NR_ORDEM_COMPRA LIKE '%;" & Oc_Sql & "' AND (CD_ENTIDADE = " & Cd_Entidade & ")"
+                                 " NR_ORDEM_COMPRA LIKE '%;" & Oc_Sql & "' AND (CD_ENTIDADE = " & Cd_Entidade & ") OR " &
+                                 " NR_ORDEM_COMPRA LIKE '%;" & Oc_Sql & ";%' AND (CD_ENTIDADE = " & Cd_Entidade & ")"
 
                         Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, MyClass.Name, 0, RsDataSet, SQL)
 
@@ -121,6 +123,8 @@ Partial Public Class frm_Orcamentos
 
         Valor_Campo = ""
         Dim RsDataSet As New ADODB.Recordset
+        Dim Inclusao_Pendente As Boolean = False
+        Try
         With RsDataSet
             .ActiveConnection = ConexaoBd.CnBanco
             .CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -130,6 +134,7 @@ Partial Public Class frm_Orcamentos
             .Open(X_SQL, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockPessimistic)
             X_SQL = "" 'esvazia o SQL
             .AddNew()
+            Inclusao_Pendente = True
             .Fields("CD_USUARIO").Value = Codigo_Usuario
             'Novos Campos 21/12
             .Fields("CD_USUARIOAT").Value = Codigo_Usuario
@@ -155,6 +160,7 @@ Partial Public Class frm_Orcamentos
             .Fields("CD_ORCAMENTO").Value = lbl_Cod.Text
             .Fields("DT_ATUALIZACAO").Value = Busca_DataHora_Servidor(4)
             .Update()
+            Inclusao_Pendente = False
             ' The code is read after Update, so it is the value held by the saved row. The
             ' IsNumeric check below keeps the success message from showing when no number came
             ' back.
@@ -162,6 +168,13 @@ Partial Public Class frm_Orcamentos
             .Close()
             RsDataSet = Nothing
         End With
+        Catch Ex As Exception
+            If RsDataSet IsNot Nothing AndAlso RsDataSet.State = ADODB.ObjectStateEnum.adStateOpen Then
+                If Inclusao_Pendente Then RsDataSet.CancelUpdate()
+                RsDataSet.Close()
+            End If
+            Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+        End Try
         If IsNumeric(Valor_Campo) Then
             MsgBox("Anotação na Agenda de Compromissos Código " & Valor_Campo & ", Gerada com Sucesso!", vbInformation, My.Application.Info.Title)
         End If
@@ -442,7 +455,7 @@ Partial Public Class frm_Orcamentos
                 lblSaldoAdiantamento.Visible = True
                 ' For example, 1234.5 becomes "R$ 1,234.50", with the separators of the current
                 ' culture.
-                lblSaldoAdiantamento.Text = $"Saldo de Adiantamento: {adiantamento.ToString("R$ #,###.00")}"
+                lblSaldoAdiantamento.Text = $"Saldo de Adiantamento: {adiantamento.ToString("R$ #,##0.00")}"
             End If
         Catch Ex As Exception
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
