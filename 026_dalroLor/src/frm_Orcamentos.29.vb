@@ -67,6 +67,7 @@ Partial Public Class frm_Orcamentos
 
                         OSqlQuery.Fields("VL_DESCONTO").Value = CDbl(ValorDesconto)
                         OSqlQuery.Fields("PR_DESCONTO").Value = CDbl(PercentualDescontoItem)
+                        OSqlQuery.Fields("VL_UNITARIO").Value = CDbl(VlrUnitario)
 
                         ' Total_M2 is a string, so the comparison converts it. With an area, 2
                         ' units × 3.5 m² × 10.00 = 70.00; without one, 2 × 10.00 = 20.00. The unit
@@ -208,9 +209,9 @@ Partial Public Class frm_Orcamentos
     End Sub
 
     Private Sub txtEnderecoEntrega_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtEnderecoEntrega.Validating
-        ' AndAlso keeps Integer.Parse from running on empty text. Non-numeric text still throws
-        ' here.
-        If txtEnderecoEntrega.Text <> "" AndAlso Integer.Parse(txtEnderecoEntrega.Text) > 0 Then
+        ' Integer.TryParse fails on empty or non-numeric text, which then takes the Else branch.
+        Dim codigoEnderecoEntrega As Integer
+        If Integer.TryParse(txtEnderecoEntrega.Text, codigoEnderecoEntrega) AndAlso codigoEnderecoEntrega > 0 Then
 
             lblEnderecoEntrega.Text = _funcoesGenericasEnderecoEntrega.ObterDescricaoEnderecoEntrega(
                                             txtEnderecoEntrega.Text,
@@ -279,7 +280,7 @@ Partial Public Class frm_Orcamentos
     Private Sub txt_PrDesconto_Enter(sender As Object, e As EventArgs) Handles txt_PrDesconto.Enter
         percentualDesconto = 0
         ' Keeps the percentage held on entry. Zero or negative values are stored as 0.
-        If CDec(txt_PrDesconto.Text) > 0 Then percentualDesconto = CDec(txt_PrDesconto.Text)
+        If IsNumeric(txt_PrDesconto.Text) AndAlso CDec(txt_PrDesconto.Text) > 0 Then percentualDesconto = CDec(txt_PrDesconto.Text)
     End Sub
 
     ''' <summary>
