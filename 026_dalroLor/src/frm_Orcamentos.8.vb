@@ -219,7 +219,7 @@ Partial Public Class frm_Orcamentos
                 If Not IsDBNull(TbOrcamentos.Fields("DS_ENTIDADE_DIGITADA").Value) Then
                     txt_Cliente_Digitado.Text = TbOrcamentos.Fields("DS_ENTIDADE_DIGITADA").Value
                 Else
-                    txt_Cliente_Digitado.Text = TbOrcamentos.Fields("DS_ENTIDADE").Value
+                    txt_Cliente_Digitado.Text = "" & TbOrcamentos.Fields("DS_ENTIDADE").Value
                 End If
 
                 ' The payment service is keyed on txt_Codigo.Text, so it must run after the quote
