@@ -158,9 +158,10 @@ Partial Public Class frm_Orcamentos
         Dim X_IRRF As Boolean = False
         Dim X_CSLL As Boolean = False
 
-        ' INSS and IRRF start at 0, so if a lookup throws they stay at 0.
+        ' INSS, IRRF and CSLL start at 0, so if a lookup throws they stay at 0.
         Aliquota_INSS = 0
         Aliquota_IRRF = 0
+        Aliquota_CSLL = 0
 
 
         Try
