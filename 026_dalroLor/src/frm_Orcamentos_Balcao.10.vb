@@ -27,9 +27,8 @@ Partial Public Class frm_Orcamentos_Balcao
                 If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
             End With
 
-            ' The GROUP BY on a single CD_ORCAMENTO gives one row when the quote has lines and no
-            ' row at all when it has none. ISNULL only turns null sums within an existing row into
-            ' 0.
+            ' With no GROUP BY the sums give exactly one row, even when the quote has no lines.
+            ' ISNULL turns the null sums of an empty quote into 0.
             Sql = "SELECT ISNULL(SUM(NR_ITENS),0) AS NR_ITENS, ISNULL(SUM(VL_ICMS_SUBST),0) AS VL_ICMS_SUBST," &
                 " ISNULL(SUM(VL_FCP_ST),0) AS VL_FCP_ST," &
                 " ISNULL(SUM(VL_FRETE),0) AS VL_FRETE, ISNULL(SUM(VL_OUTRAS),0) AS VL_OUTRAS," &
@@ -42,8 +41,7 @@ Partial Public Class frm_Orcamentos_Balcao
                 " ISNULL(SUM(VL_BASE_IMPOSTO_SELETIVO),0) AS VL_BASE_IMPOSTO_SELETIVO, ISNULL(SUM(VL_IMPOSTO_SELETIVO),0) AS VL_IMPOSTO_SELETIVO, ISNULL(SUM(VL_BASE_CBS),0) AS VL_BASE_CBS," &
                 " ISNULL(SUM(VL_CBS),0) AS VL_CBS, ISNULL(SUM(VL_IBS_ESTADUAL),0) AS VL_IBS_ESTADUAL, ISNULL(SUM(VL_IBS_MUNICIPAL),0) AS VL_IBS_MUNICIPAL" &
                 " FROM DBO.TBL_ORCAMENTOS" &
-                " WHERE (CD_ORCAMENTO = " & Me.lbl_Cod.Text & ")" &
-                " GROUP BY TBL_ORCAMENTOS.CD_ORCAMENTO"
+                " WHERE (CD_ORCAMENTO = " & Me.lbl_Cod.Text & ")"
 
             Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, Me.TbTotais, Sql)
             Sql = String.Empty
