@@ -5,6 +5,7 @@ Partial Public Class frm_Orcamentos_Balcao
     Inherits System.Windows.Forms.Form
 
     Private Sub Get_Dados_Padrao_Cliente()
+        Dim rs As New ADODB.Recordset
         Try
 
             ' The code is concatenated into the WHERE clause and passed to CInt further down, so a
@@ -18,7 +19,6 @@ Partial Public Class frm_Orcamentos_Balcao
             ' Lets the status text repaint before the blocking queries start.
             Application.DoEvents()
 
-            Dim rs As New ADODB.Recordset
             Dim Sql As String
             Dim Ds As DataSet
 
@@ -309,6 +309,10 @@ Partial Public Class frm_Orcamentos_Balcao
 
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & GetCurrentMethod.Name, Me.Name, Nothing)
+        Finally
+            If rs IsNot Nothing AndAlso rs.State = ADODB.ObjectStateEnum.adStateOpen Then
+                rs.Close()
+            End If
         End Try
 
     End Sub
