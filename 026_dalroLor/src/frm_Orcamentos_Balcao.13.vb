@@ -62,6 +62,8 @@ Partial Public Class frm_Orcamentos_Balcao
                 ' stops at the zero check.
                 Codigo_Pesquisado = Nothing
                 Comando = String.Empty
+                ' Abrir_RecordSet has already reported a failed open, which leaves the recordset closed.
+                If rs.State <> 1 Then Loading_Fim(False) : frm_Principal.st_Status.Text = "Pronto." : Exit Sub
 
                 ' Each field is copied only when its check passes. A null or non-numeric column
                 ' leaves the control with whatever it showed before.
