@@ -39,6 +39,7 @@ Partial Public Class frm_Orcamentos_Balcao
     ''' a zero unit price ends the search and fills nothing.
     ''' </summary>
     Private Sub Get_Tabela_Preco()
+        Dim TbTabelaPreco As New ADODB.Recordset
         Try
             If Not IsNumeric(txt_Produto.Text) Then Exit Sub
             If Not IsNumeric(txt_Cliente.Text) Then Exit Sub
@@ -47,7 +48,6 @@ Partial Public Class frm_Orcamentos_Balcao
             System.Windows.Forms.Application.DoEvents()
 
             Dim Comando As String = ""
-            Dim TbTabelaPreco As New ADODB.Recordset
             With TbTabelaPreco
 
                 .ActiveConnection = CnBanco
@@ -229,6 +229,8 @@ Partial Public Class frm_Orcamentos_Balcao
             frm_Principal.st_Status.Text = "Pronto."
 
         Catch ex As System.Exception
+            If TbTabelaPreco IsNot Nothing AndAlso TbTabelaPreco.State = 1 Then TbTabelaPreco.Close()
+            TbTabelaPreco = Nothing
             Call Trata_Erros(ex.Message + ControlChars.NewLine + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -330,6 +332,8 @@ Partial Public Class frm_Orcamentos_Balcao
 
             Call Carrega_Grid_Itens()
             Call Carrega_Totais_NF()
+
+            Atualizar_Valor_Unitario_Com_Base_Custo_Medio = True
 
         Catch ex As System.Exception
             Call Trata_Erros(ex.Message + ControlChars.NewLine + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
