@@ -342,6 +342,7 @@ Partial Public Class frm_Orcamentos_Balcao
             ElseIf e.KeyCode = Cd_Cancelar And e.Shift = False And X_F7_Pressionado = False Then
                 X_F7_Pressionado = True
 
+                Try
                 e.Handled = 0
 
                 If IsNumeric(lbl_Cod.Text) Then
@@ -375,11 +376,15 @@ Partial Public Class frm_Orcamentos_Balcao
                 ' Loading_Inicia and Loading_Fim bracket Cancelar.
                 Call Loading_Inicia(False)
 
-                Cancelar()
+                Try
+                    Cancelar()
+                Finally
+                    Call Loading_Fim(False)
+                End Try
 
-                Call Loading_Fim(False)
-
-                X_F7_Pressionado = False
+                Finally
+                    X_F7_Pressionado = False
+                End Try
 
             ElseIf e.KeyCode = Cd_InfoTab And e.Shift = False Then
                 e.Handled = 0
