@@ -17,6 +17,7 @@ Partial Public Class frm_Orcamentos_Balcao
             If Busca_Count("TBL_CONFIGURACOES_ORCAMENTOS", "CD_EMPRESA = " & Codigo_Empresa & " AND CD_FILIAL = " & Codigo_Filial) <= 0 Then
                 MsgBox("Configuração dos Orçamentos não Configurado para a Filial Atual!" & vbNewLine & "Verifique as Configurações [Menu / Faturamento / Orçamentos / Configurações].", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                 Dispose()
+                Exit Sub
             End If
 
             Select Case frm_Nome
