@@ -137,6 +137,7 @@ TENTAR_NOVAMENTE_01:
                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_Transportador, "Nenhum Transportador com este Código", ErrorIconAlignment.MiddleLeft)
                     e.Cancel = True
                     txt_Transportador.Focus()
+                    rsDados.Close()
                     Exit Sub
                 Else
                     ' A carrier that exists but is inactive is rejected the same way as an unknown
@@ -145,6 +146,7 @@ TENTAR_NOVAMENTE_01:
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_Transportador, "Transportador não está ativo", ErrorIconAlignment.MiddleLeft)
                         txt_Transportador.Focus()
                         e.Cancel = True
+                        rsDados.Close()
                         Exit Sub
                     Else
                         lbl_Transportador.Text = rsDados.Fields("DS_ENTIDADE").Value
@@ -229,13 +231,14 @@ TENTAR_NOVAMENTE_01:
                             Variaveis.Codigo_Pesquisado = lbl_Cod.Text
                             Call Localizar()
                         End If
+                        Call Loading_Fim(False)
                         Exit Sub
                     ElseIf X_PDV And Variaveis.X_Atende_Perfil_Requisitos_PAFECF_Por_Estado = True Then
                         frm_Principal.st_Status.Text = "AGUARDE... VERIFICANDO SE JÁ IMPRIMIU - DAV."
                         Application.DoEvents()
                         ' If either printed-document check returns True, the item is not saved.
-                        If Verifica_Documento_ImpressoECF_NaoFiscal(Me.Name, lbl_Cod.Text, True) Then Exit Sub
-                        If Verifica_Documento_ImpressoECF_Fiscal(Me.Name, lbl_Cod.Text, True) Then Exit Sub
+                        If Verifica_Documento_ImpressoECF_NaoFiscal(Me.Name, lbl_Cod.Text, True) Then Call Loading_Fim(False) : Exit Sub
+                        If Verifica_Documento_ImpressoECF_Fiscal(Me.Name, lbl_Cod.Text, True) Then Call Loading_Fim(False) : Exit Sub
                     End If
                 End If
                 Gravar_Itens(0, False)
@@ -392,12 +395,13 @@ TENTAR_NOVAMENTE_01:
                             Variaveis.Codigo_Pesquisado = lbl_Cod.Text
                             Call Localizar()
                         End If
+                        Call Loading_Fim(False)
                         Exit Sub
                     ElseIf X_PDV And Variaveis.X_Atende_Perfil_Requisitos_PAFECF_Por_Estado = True Then
                         frm_Principal.st_Status.Text = "AGUARDE... VERIFICANDO SE JÁ IMPRIMIU - DAV."
                         Application.DoEvents()
-                        If Verifica_Documento_ImpressoECF_NaoFiscal(Me.Name, lbl_Cod.Text, True) Then Exit Sub
-                        If Verifica_Documento_ImpressoECF_Fiscal(Me.Name, lbl_Cod.Text, True) Then Exit Sub
+                        If Verifica_Documento_ImpressoECF_NaoFiscal(Me.Name, lbl_Cod.Text, True) Then Call Loading_Fim(False) : Exit Sub
+                        If Verifica_Documento_ImpressoECF_Fiscal(Me.Name, lbl_Cod.Text, True) Then Call Loading_Fim(False) : Exit Sub
                     End If
                 End If
                 Gravar_Itens(0, False)
