@@ -165,11 +165,11 @@ Partial Public Class frm_Orcamentos_Balcao
                                 CnBanco.Execute("INSERT INTO DBO.TBL_PEDIDOS_SERVICOS (CD_PEDIDO, CD_ITEM, CD_VENDEDOR, CD_SERVICO, CD_USUARIO, CD_USUARIOAT, CD_CME, DS_CME, NR_QUANTIDADE, VL_UNITARIO, VL_TOTAL, VL_BASE_ISS, AL_ISS, AL_IRRF, AL_INSS, AL_CSLL, DS_SERVICO, DS_UNIDADE, PR_COMISSAO, DS_INFO_ADICIONAL_NFE, DT_ATUALIZACAO)" & "SELECT " & _
                                                             Ultimo_Codigo & ", " & Item & ", " & CLng(txt_Vendedor.Text) & ", CD_MATERIAL, " & Codigo_Usuario & ", " & Codigo_Usuario & ", " & CD_CME & ", '" & Replace(DS_CME, "'", "''") & "', NR_QUANTIDADE, VL_UNITARIO, VL_TOTAL, VL_TOTAL, AL_ISS, " & Replace(CDbl(Aliquota_IRRF), ",", ".") & ", " & Replace(CDbl(Aliquota_INSS), ",", ".") & ", " & Replace(CDbl(Aliquota_CSLL), ",", ".") & ", " & "DS_MATERIAL, DS_UNIDADE, PR_COMISSAO, DS_OBS, GETDATE() FROM DBO.TMP_IMPORTAR_LANCAMENTOS WHERE CD_USUARIO = " & Codigo_Usuario & " AND CD_ITEM = " & rsTmp.Fields("CD_ITEM").Value & "")
 
-                                Item = Item + 1
-
                                 frm_Principal.st_Status.Text = "Aguarde... Atualizando Impostos."
                                 System.Windows.Forms.Application.DoEvents()
                                 CnBanco.Execute("EXEC SP_CALCULA_IMPOSTOS_PEDIDOS_SERVICOS " & Ultimo_Codigo & ", " & Item & ", " & CD_CME & ", " & rsTmp.Fields("CD_MATERIAL").Value)
+
+                                Item = Item + 1
                             End If
 
                             If IsNumeric(rsTmp.Fields("CD_IMPORTACAO").Value) Then
