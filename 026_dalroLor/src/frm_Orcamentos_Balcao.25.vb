@@ -219,14 +219,18 @@ Partial Public Class frm_Orcamentos_Balcao
 
                         MessageBox.Show("O item " & Rs.Fields("CD_MATERIAL").Value & " - " & "'" & Rs.Fields("DS_MATERIAL").Value & "'" & vbNewLine &
                                         "está configurado para controle de lote, porém está sem Lote informado.", "Atenção", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                        If Rs.State = 1 Then Rs.Close()
+                        If TbItensOrcamento.State = 1 Then TbItensOrcamento.Close()
                         Exit Sub
                     End If
 
+                    If Rs.State = 1 Then Rs.Close()
                     Rs = Nothing
 
                     TbItensOrcamento.MoveNext()
                 Loop
             End If
+            If TbItensOrcamento.State = 1 Then TbItensOrcamento.Close()
             TbItensOrcamento = Nothing
 
             If Funcoes.Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) Then
@@ -644,20 +648,20 @@ Partial Public Class frm_Orcamentos_Balcao
 
                         If TbItens.Fields("X_SERVICO").Value = False Then
                             If X_Regra_OBS_Gerar_NF = True Then
-                                Observacao_Item = Funcoes.Get_Regra_OBS_NF_Item(Cod_Lancamento_Venda_Gerada, CStr(Num_Itens_Geral), "", 1)
+                                Observacao_Item = Funcoes.Get_Regra_OBS_NF_Item(Cod_Lancamento_Venda_Gerada, CStr(Num_Itens_Produto), "", 1)
 
                                 If Trim(Observacao_Item) <> "" Then
                                     If TbItens.Fields("DS_OBS").Value.ToString().IndexOf(Observacao_Item) < 0 Then
                                         frm_Principal.st_Status.Text = "Aguarde... Atualizando Observações."
                                         Application.DoEvents()
-                                        ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO_ITENS SET DS_INFO_ADICIONAL_NFE = CASE WHEN DS_INFO_ADICIONAL_NFE IS NULL THEN '" & Observacao_Item & "' ELSE DS_INFO_ADICIONAL_NFE + ' " & Observacao_Item & "' END WHERE CD_LANCAMENTO = " & Cod_Lancamento_Venda_Gerada & " AND CD_ITEM = " & Num_Itens_Geral)
-                                        GravarMD5($"CD_LANCAMENTO = {Cod_Lancamento_Venda_Gerada} AND CD_ITEM = {Num_Itens_Geral}", "TBL_NOTAS_FATURAMENTO_ITENS", "")
+                                        ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO_ITENS SET DS_INFO_ADICIONAL_NFE = CASE WHEN DS_INFO_ADICIONAL_NFE IS NULL THEN '" & Replace(Observacao_Item, "'", "''") & "' ELSE DS_INFO_ADICIONAL_NFE + ' " & Replace(Observacao_Item, "'", "''") & "' END WHERE CD_LANCAMENTO = " & Cod_Lancamento_Venda_Gerada & " AND CD_ITEM = " & Num_Itens_Produto)
+                                        GravarMD5($"CD_LANCAMENTO = {Cod_Lancamento_Venda_Gerada} AND CD_ITEM = {Num_Itens_Produto}", "TBL_NOTAS_FATURAMENTO_ITENS", "")
                                     End If
                                 End If
                             End If
                         End If
 
-                        Num_Itens_Produto += 1
+                        If TbItens.Fields("X_SERVICO").Value = False Then Num_Itens_Produto += 1
                         Num_Itens_Geral += 1
 
                         Application.DoEvents()
