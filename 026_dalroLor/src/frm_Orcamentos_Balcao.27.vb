@@ -184,6 +184,7 @@ Partial Public Class frm_Orcamentos_Balcao
                 ' The key is read back after Update, and everything below depends on it being
                 ' numeric.
                 CodigoLancamento = .Fields("CD_LANCAMENTO").Value
+                .Close()
             End With
             objRs_NF = Nothing
 
@@ -324,11 +325,11 @@ Partial Public Class frm_Orcamentos_Balcao
                                 ' number of the line just inserted.
                                 Lei_Transparencia_Servicos(Me, "", CodigoLancamento, CD_ITEM)
 
-                                CD_ITEM += 1
-
                                 frm_Principal.st_Status.Text = "Aguarde... Atualizando Impostos."
                                 Application.DoEvents()
                                 CnBanco.Execute("EXEC SP_CALCULA_IMPOSTOS_NOTAS_FATURAMENTO_SERVICOS " & CodigoLancamento & ", " & CD_ITEM & ", " & Cd_Cme & ", " & objRs_TMP_IMPORTAR_LANCAMENTOS.Fields("CD_MATERIAL").Value)
+
+                                CD_ITEM += 1
 
                             End If
 
@@ -383,9 +384,9 @@ Partial Public Class frm_Orcamentos_Balcao
                 With objRs
                     .ActiveConnection = CnBanco
                     .CursorLocation = CursorLocationEnum.adUseClient
-                    ' Here lbl_Cod is matched as a service order number. Every quote pointing to
-                    ' it is set to status 2 and rehashed.
-                    Stm_SQL = "SELECT CD_ORDEM_SERVICO, CD_ORCAMENTO FROM DBO.TBL_ORCAMENTOS WHERE (CD_ORDEM_SERVICO = " & lbl_Cod.Text & ")"
+                    ' Here lbl_Cod is matched as the quote number. When the quote is linked to a
+                    ' service order, it is set to status 2 and rehashed.
+                    Stm_SQL = "SELECT CD_ORDEM_SERVICO, CD_ORCAMENTO FROM DBO.TBL_ORCAMENTOS WHERE (CD_ORCAMENTO = " & lbl_Cod.Text & ")"
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, objRs, Stm_SQL)
                     Stm_SQL = String.Empty
                     If .RecordCount > 0 Then
@@ -405,8 +406,8 @@ Partial Public Class frm_Orcamentos_Balcao
                     Application.DoEvents()
                     If .State = ObjectStateEnum.adStateOpen Then .Close()
                     ' The reverse link also gets status 2: the quote referenced by a service order
-                    ' whose number equals lbl_Cod.
-                    Stm_SQL = "SELECT CD_ORDEM, CD_ORCAMENTO FROM DBO.TBL_ORDEM_SERVICO WHERE (CD_ORDEM = " & lbl_Cod.Text & ")"
+                    ' that points to lbl_Cod.
+                    Stm_SQL = "SELECT CD_ORDEM, CD_ORCAMENTO FROM DBO.TBL_ORDEM_SERVICO WHERE (CD_ORCAMENTO = " & lbl_Cod.Text & ")"
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, objRs, Stm_SQL)
                     Stm_SQL = String.Empty
                     If .RecordCount > 0 Then
