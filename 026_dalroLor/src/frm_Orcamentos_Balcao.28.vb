@@ -18,6 +18,7 @@ Partial Public Class frm_Orcamentos_Balcao
     ''' adds technical-sheet consumption.
     ''' </summary>
     Private Sub Gera_Ordem_Producao()
+        Dim Transacao_Aberta As Boolean = False
         Try
             frm_Principal.st_Status.Text = "Aguarde... Verificando se o Orçamento já gerou Ordem de Produção."
             ' DoEvents lets the status text repaint before the blocking database call. It also
@@ -85,6 +86,8 @@ Partial Public Class frm_Orcamentos_Balcao
             ' 55 give "Urgente IMPORTADO ORCAMENTO NR. 55", while a blank observation gives
             ' "IMPORTADO ORCAMENTO NR. 55".
             Adiciona_Parametro_Texto(Cmd_Ordem, IIf(Trim(txt_OBS.Text) = "", "", txt_OBS.Text & " ") & "IMPORTADO ORCAMENTO NR. " & lbl_Cod.Text)
+            CnBanco.BeginTrans()
+            Transacao_Aberta = True
             Cmd_Ordem.Execute()
             Cmd_Ordem = Nothing
 
@@ -140,12 +143,17 @@ Partial Public Class frm_Orcamentos_Balcao
                         Rst_Itens_Orcamento.MoveNext()
                     Loop
                 Else
-                    ' A quote with no items leaves the order header inserted above without items.
+                    ' A quote with no items undoes the order header inserted above.
                     ' It also skips the consumption step, the log and the success message.
+                    CnBanco.RollbackTrans()
+                    Transacao_Aberta = False
+                    MsgBox("Atenção! Orçamento sem Itens. Ordem de Produção não Gerada.", vbExclamation, My.Application.Info.Title)
                     Exit Sub
                 End If
                 Rst_Itens_Orcamento.Close()
                 Rst_Itens_Orcamento = Nothing
+                CnBanco.CommitTrans()
+                Transacao_Aberta = False
                 'FINALIZA INSERCAO DE ITENS PRODUZIDOS NA ORDEM PRODUCAO
 
                 'inicia processo de inserção dos produtos de consumo na ordem de producao
@@ -263,12 +271,14 @@ Partial Public Class frm_Orcamentos_Balcao
                 End If
                 'FINAL GERAÇÃO DO CONSUMO NA ORDEM DE PRODUÇÃO
             End If
+            If Transacao_Aberta Then CnBanco.CommitTrans() : Transacao_Aberta = False
             ' The log entry is tied to the quote record, not to the new order.
             Gravar_Log_Manual(CLng(lbl_Cod.Text), "TBL_ORCAMENTOS", "", "GEROU ORDEM DE PRODUCAO - FUNCAO: " & Reflection.MethodInfo.GetCurrentMethod.Name, "", Me)
             MsgBox("Ordem de Produção Gerado com Sucesso." & vbNewLine & "Código da Ordem de Produção: " & Codigo_Gerado, vbInformation, My.Application.Info.Title)
         Catch ex As Exception
-            ' Any failure lands here, including date and code conversions. No transaction wraps
-            ' the inserts, so rows written before the error stay in the database.
+            ' Any failure lands here, including date and code conversions. The header and produced
+            ' items are undone; consumption rows written before the error stay in the database.
+            If Transacao_Aberta Then CnBanco.RollbackTrans()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
