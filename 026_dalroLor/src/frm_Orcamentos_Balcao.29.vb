@@ -6,6 +6,10 @@ Partial Public Class frm_Orcamentos_Balcao
 
     Private Sub Gerar_Ordem_Servico()
 
+        Dim RsConsulta As ADODB.Recordset = Nothing
+        Dim RsOrcamentosMateriais As ADODB.Recordset = Nothing
+        Dim RsOrcamentosServicos As ADODB.Recordset = Nothing
+
         Try
 
             If IsNumeric(lbl_Cod.Text) = False Then Exit Sub
@@ -28,7 +32,7 @@ Partial Public Class frm_Orcamentos_Balcao
                 Exit Sub
             End If
 
-            Dim RsConsulta As New ADODB.Recordset
+            RsConsulta = New ADODB.Recordset
             Dim mySql As String
 
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Dados."
@@ -53,6 +57,7 @@ Partial Public Class frm_Orcamentos_Balcao
                     MsgBox("Atenção! Ordem de Serviço já Gerada com essa Nota!" & vbNewLine &
                            "Código do Lançamento da Ordem de Serviço: " & !CD_ORDEM.Value, MsgBoxStyle.Exclamation, My.Application.Info.Title)
 
+                    .Close()
                     Exit Sub
 
                 End If
@@ -161,7 +166,7 @@ Partial Public Class frm_Orcamentos_Balcao
             frm_Principal.st_Status.Text = "Aguarde Gerando Itens da OS."
             Application.DoEvents()
 
-            Dim RsOrcamentosMateriais As New ADODB.Recordset
+            RsOrcamentosMateriais = New ADODB.Recordset
 
             'Buscar codigo da filial
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Código da Entidade da Filial."
@@ -287,7 +292,7 @@ Partial Public Class frm_Orcamentos_Balcao
             RsOrcamentosMateriais = Nothing
 
             'Servicos
-            Dim RsOrcamentosServicos As New ADODB.Recordset
+            RsOrcamentosServicos = New ADODB.Recordset
 
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Serviços Orçamento."
             Application.DoEvents()
@@ -428,9 +433,16 @@ Partial Public Class frm_Orcamentos_Balcao
             CodigoOrdemServico = Nothing
 
         Catch Ex As Exception
+            Fechar_Recordset(RsConsulta)
+            Fechar_Recordset(RsOrcamentosMateriais)
+            Fechar_Recordset(RsOrcamentosServicos)
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
 
+    End Sub
+
+    Private Sub Fechar_Recordset(ByVal Rs As ADODB.Recordset)
+        If Rs IsNot Nothing AndAlso (Rs.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then Rs.Close()
     End Sub
 
 End Class
