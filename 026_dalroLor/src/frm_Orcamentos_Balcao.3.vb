@@ -351,7 +351,7 @@ Partial Public Class frm_Orcamentos_Balcao
                         Else
                             btn_Excluir.Enabled = False
                             btn_Excluir_Item.Enabled = False
-                            btn_Excluir_Multiplos.Enabled = True
+                            btn_Excluir_Multiplos.Enabled = False
                         End If
 
                         Habilita_Campo(1, Me)
