@@ -173,6 +173,7 @@ Partial Public Class frm_Orcamentos_Balcao
 
                                             .Fields("DT_ATUALIZACAO").Value = Dt_Atualizacao
                                             .Update()
+                                            xNr += 1
                                         End With
                                     End If
                                 End If
@@ -201,16 +202,23 @@ Partial Public Class frm_Orcamentos_Balcao
                                 .Fields("NR_QUANTIDADE").Value = CDbl(Saldo)
                                 .Fields("DT_ATUALIZACAO").Value = Dt_Atualizacao
                                 .Update()
+                                xNr += 1
                             End With
                         End If
 
-                        xNr += 1
                         .MoveNext()
                     End While
+                    If Rst_SolicitacaoItens.State = 1 Then Rst_SolicitacaoItens.Close()
                 End If
                 .Close()
                 RsContrato = Nothing
             End With
+
+            If xNr <= 1 Then
+                Executar_Consulta("DELETE FROM DBO.TBL_COMPRAS_SOLICITACAO WHERE CD_SOLICITACAO = ?", X_Cod_Solicitacao)
+                MsgBox("Nenhum Item Necessita de Transferência. Solicitação não Gerada.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                Exit Sub
+            End If
 
             Call Gravar_Log_Manual(CLng(lbl_Cod.Text), "TBL_ORCAMENTOS", "", "GEROU SOLICITACAO TRANSFERENCIA - FUNCAO: " & System.Reflection.MethodBase.GetCurrentMethod().Name, "", Me)
 
@@ -238,6 +246,7 @@ Partial Public Class frm_Orcamentos_Balcao
                 If .RecordCount > 0 Then
                     Filial_Origem_Transferência = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "CD_FILIAL_ORIGEM_TRANSFERENCIA", "TBL_CONFIGURACOES_ORCAMENTOS", "CD_EMPRESA = " & Rst.Fields("CD_EMPRESA").Value & " AND CD_FILIAL = " & Rst.Fields("CD_FILIAL").Value, "", "")
                 End If
+                If .State = 1 Then .Close()
             End With
 
         Catch ex As Exception
