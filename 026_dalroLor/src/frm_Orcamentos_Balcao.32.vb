@@ -280,7 +280,7 @@ Partial Public Class frm_Orcamentos_Balcao
 
                 If (txt_VlDesconto_Item.Text <= 0 And txt_PrDesconto_Item.Text > 0) Then Nr_Indicador_Desconto = 0
 
-                If txt_PrDesconto.Text = Variaveis.txt_DescCampo Then
+                If txt_PrDesconto_Item.Text <> Variaveis.txt_DescCampo Then
                     txt_VlDesconto_Item.Text = Format(ed_VlTotal.Text * (txt_PrDesconto_Item.Text / 100), "Standard")
                 End If
 
@@ -313,14 +313,15 @@ Partial Public Class frm_Orcamentos_Balcao
                                 Localizar()
                             End If
 
+                            Procedures.Loading_Fim(False)
                             Exit Sub
                         Else
                             If X_PDV = True And Variaveis.X_Atende_Perfil_Requisitos_PAFECF_Por_Estado = True Then
                                 frm_Principal.st_Status.Text = "AGUARDE... VERIFICANDO SE JÁ IMPRIMIU - DAV."
                                 System.Windows.Forms.Application.DoEvents()
 
-                                If (Funcoes.Verifica_Documento_ImpressoECF_NaoFiscal(Me.Name, lbl_Cod.Text, True) = True) Then Exit Sub
-                                If (Funcoes.Verifica_Documento_ImpressoECF_Fiscal(Me.Name, lbl_Cod.Text, True) = True) Then Exit Sub
+                                If (Funcoes.Verifica_Documento_ImpressoECF_NaoFiscal(Me.Name, lbl_Cod.Text, True) = True) Then Procedures.Loading_Fim(False) : Exit Sub
+                                If (Funcoes.Verifica_Documento_ImpressoECF_Fiscal(Me.Name, lbl_Cod.Text, True) = True) Then Procedures.Loading_Fim(False) : Exit Sub
                             End If
                         End If
 
@@ -385,7 +386,7 @@ Partial Public Class frm_Orcamentos_Balcao
             End If
 
             If IsNumeric(lbl_Desconto_especial.Text) Then
-                If (X_Editou = True AndAlso X_Permitir_Desconto_Condicao_Especial_Superior_Usuario = False AndAlso Microsoft.VisualBasic.Trim(lbl_Desconto_especial.Text) = "" AndAlso lbl_Desconto_especial.Text <= 0) And CDbl(txt_PrDesconto_Item.Text) > CDbl(lbl_Desconto_especial.Text) Then
+                If (X_Editou = True AndAlso X_Permitir_Desconto_Condicao_Especial_Superior_Usuario = False AndAlso Microsoft.VisualBasic.Trim(lbl_Desconto_especial.Text) <> "" AndAlso lbl_Desconto_especial.Text <= 0) And CDbl(txt_PrDesconto_Item.Text) > CDbl(lbl_Desconto_especial.Text) Then
                     Valida_PrDesconto_Forma_Pagamento()
                 End If
             End If
