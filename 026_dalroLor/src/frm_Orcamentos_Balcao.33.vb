@@ -254,7 +254,7 @@ Partial Public Class frm_Orcamentos_Balcao
             .CursorLocation = CursorLocationEnum.adUseClient
         End With
 
-        SQL = "SELECT * FROM DBO.TBL_NOTAS_FATURAMENTO WHERE CD_LANCAMENTO = " & codOrcamento
+        SQL = "SELECT CD_LANCAMENTO FROM DBO.SEL_ORCAMENTOS_NOTA_FISCAL_VENDA_VINCULADA WHERE CD_ORCAMENTO = " & codOrcamento
 
         Call Abrir_RecordSet(MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbVerificacao, SQL)
         SQL = String.Empty
@@ -262,6 +262,8 @@ Partial Public Class frm_Orcamentos_Balcao
         If TbVerificacao.RecordCount > 0 Then
             GeraTRF = True
         End If
+
+        If TbVerificacao.State = ObjectStateEnum.adStateOpen Then TbVerificacao.Close()
 
         Return GeraTRF
     End Function
@@ -293,11 +295,13 @@ Partial Public Class frm_Orcamentos_Balcao
                  "CANCELAMENTO NÃO PODE SER PROSSEGUIR É NECESSÁRIO INFORMAR O SETOR FINANCEIRO QUE OS LANÇAMENTOS " & cancela_orcamento & " POSSUEM BAIXAS E QUE SEJA FEITA A EXCLUSÃO DA(S) BAIXA(S) OU DESAGRUPAMENTO DA(S) PARCELAS, APÓS ESSE PROCESSO VOLTAR E EXECUTAR A ROTINA DE CANCELAMENTO NOVAMENTE", MsgBoxStyle.Information, My.Application.Info.Title)
             End If
 
+            If TbVerificacao.State = ObjectStateEnum.adStateOpen Then TbVerificacao.Close()
             TbVerificacao = Nothing
             Return cancela_orcamento
 
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            Return "ERRO"
         End Try
     End Function
 
