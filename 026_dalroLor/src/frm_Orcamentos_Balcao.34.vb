@@ -23,8 +23,8 @@ Partial Public Class frm_Orcamentos_Balcao
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
                 ' An invoice matches either directly by CD_ORCAMENTO or when this code appears as
-                ' text anywhere in its CD_ORCAMENTOS_IMPORTADOS list.
-                Sql = "SELECT CD_LANCAMENTO, NR_DOCUMENTO, CD_ORCAMENTO FROM DBO.TBL_NOTAS_FATURAMENTO WHERE (CD_ORCAMENTO = " + lbl_Cod.Text + ") OR (CD_ORCAMENTOS_IMPORTADOS LIKE '%" + lbl_Cod.Text + "%')"
+                ' a whole number, not next to other digits, in its CD_ORCAMENTOS_IMPORTADOS list.
+                Sql = "SELECT CD_LANCAMENTO, NR_DOCUMENTO, CD_ORCAMENTO FROM DBO.TBL_NOTAS_FATURAMENTO WHERE (CD_ORCAMENTO = " + lbl_Cod.Text + ") OR (' ' + CD_ORCAMENTOS_IMPORTADOS + ' ' LIKE '%[^0-9]" + lbl_Cod.Text + "[^0-9]%')"
 
                 Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, TbDocumentos, Sql)
                 Sql = String.Empty
