@@ -146,6 +146,8 @@ Partial Public Class frm_Orcamentos_Balcao
 
                     End While
 
+                    Arquivo_XML_LEITURA.Close()
+
                     ' GravarMD5 follows each direct UPDATE of this row. Keep that pairing when
                     ' adding writes to TBL_NOTAS_FATURAMENTO.
                     GravarMD5($"CD_LANCAMENTO = {Cod_Lancamento}", "TBL_NOTAS_FATURAMENTO", "")
@@ -195,6 +197,8 @@ Partial Public Class frm_Orcamentos_Balcao
 
                 If Rst_Baixas.RecordCount > 0 Then
 
+                    While Not Rst_Baixas.EOF
+
                     ' Rows that depend on a settlement go first: credit limit, customer advance,
                     ' split costs with origin 11. The settlements themselves follow.
                     Deleta_Dados("TBL_ENTIDADES_LIMITE_CREDITO", "(CD_LANCAMENTO_CR = " & Rst_Notas.Fields("CD_LANCAMENTO").Value & ") AND (CD_ITEM_BAIXA = " & Rst_Baixas.Fields("CD_ITEM").Value & ") AND (NR_PARCELA_BAIXA = " & Rst_Baixas.Fields("NR_PARCELA").Value & ")")
@@ -205,6 +209,10 @@ Partial Public Class frm_Orcamentos_Balcao
                     ' This is broader than the line above. It removes every settlement of that
                     ' parcel, whatever its item.
                     Deleta_Dados("TBL_FINANCEIRO_TITULOS_ARECEBER_BAIXAS", "(CD_LANCAMENTO = " & Rst_Notas.Fields("CD_LANCAMENTO").Value & ") AND (NR_PARCELA = " & Rst_Baixas.Fields("NR_PARCELA").Value & ")")
+
+                    Rst_Baixas.MoveNext()
+
+                    End While
 
                 End If
 
