@@ -398,7 +398,6 @@ Partial Public Class frm_Orcamentos_Balcao
 
                         With Tb_Orçamento_Compra
 
-                            .ActiveConnection = CnBanco
                             .CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
                             sql = "SELECT CD_ORCAMENTO, NR_ORDEM_COMPRA " &
@@ -407,9 +406,15 @@ Partial Public Class frm_Orcamentos_Balcao
                                   " OR " &
                                   " NR_ORDEM_COMPRA LIKE '" & Replace(descricao, "'", "''") & ";%' AND (CD_ENTIDADE = " & Cd_Cliente_Sql & ")" &
                                   " OR " &
-                                  " NR_ORDEM_COMPRA LIKE '%;" & Replace(descricao, "'", "''") & "' AND (CD_ENTIDADE = " & Cd_Cliente_Sql & ")"
+                                  " NR_ORDEM_COMPRA LIKE '%;" & Replace(descricao, "'", "''") & "' AND (CD_ENTIDADE = " & Cd_Cliente_Sql & ")" &
+                                  " OR " &
+                                  " NR_ORDEM_COMPRA LIKE ? AND (CD_ENTIDADE = " & Cd_Cliente_Sql & ")"
 
-                            Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Tb_Orçamento_Compra, sql)
+                            Dim Cmd_Ordem_Compra As New ADODB.Command
+                            Cmd_Ordem_Compra.ActiveConnection = CnBanco
+                            Cmd_Ordem_Compra.CommandText = sql
+                            Cmd_Ordem_Compra.Parameters.Append(Cmd_Ordem_Compra.CreateParameter("NR_ORDEM_COMPRA", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, Len(descricao) + 4, "%;" & descricao & ";%"))
+                            .Open(Cmd_Ordem_Compra, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockReadOnly)
 
                             sql = String.Empty
 
