@@ -45,7 +45,7 @@ Partial Public Class frm_Orcamentos_Balcao
         Try
             _lancamentoServico = New PagamentoLancamentoServico(OrigemPagamento.Orcamento, Mivorio.Empresarial.Entities.Faturamento.Enumeradores.TipoPagamento.Receber, txt_Codigo.Text)
 
-            If _lancamentoServico.RetornarTodosPagamentos().Count >= 0 Then RecalcularPagamentos()
+            If _lancamentoServico.RetornarTodosPagamentos().Count > 0 Then RecalcularPagamentos()
 
             ' Payments are generated before their instalments.
             _lancamentoServico.GerarPagamentoAutomaticamente()
