@@ -255,7 +255,7 @@ Partial Public Class frm_Orcamentos_Balcao
                         txt_Tabela_Preco.Text = .Fields("CD_TABELA_PRECO").Value
                     End If
 
-                    If Not IsDBNull(.Fields("CD_TABELA_PRECO").Value) Then
+                    If Not IsDBNull(.Fields("DS_TABELA_PRECO").Value) Then
                         lbl_Tabela_Preco_Cabecalho.Text = .Fields("DS_TABELA_PRECO").Value
                     End If
 
@@ -357,6 +357,8 @@ Partial Public Class frm_Orcamentos_Balcao
                         Atualizar_Valor_Unitario_Com_Base_Valor_Unitario_Venda_Cad_Produto(False, True)
                     End If
                 Else
+                    Loading_Principal(False)
+                    frm_Principal.st_Status.Text = "Pronto."
                     Exit Sub
                 End If
 
