@@ -307,6 +307,10 @@ Partial Public Class frm_Orcamentos_Balcao
 
                                 Call Formata_Campos()
 
+                                .Close()
+
+                                frm_Principal.st_Status.Text = "Pronto."
+
                                 Exit Sub
 
                             End If
