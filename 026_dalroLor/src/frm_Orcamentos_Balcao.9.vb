@@ -189,6 +189,7 @@ Partial Public Class frm_Orcamentos_Balcao
             ' the handler doesn't reset them.
             Aliquota_INSS = 0
             Aliquota_IRRF = 0
+            Aliquota_CSLL = 0
 
             'BUSCO DOS PARAMETROS DO SERVICO
             Dim rs As ADODB.Recordset = New ADODB.RecordsetClass
