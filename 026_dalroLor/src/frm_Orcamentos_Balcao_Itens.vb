@@ -61,6 +61,7 @@ Partial Public Class frm_Orcamentos_Balcao
                         Call Localizar()
                     End If
 
+                    Call Loading_Fim(False)
                     Exit Sub
                 End If
 
@@ -70,10 +71,12 @@ Partial Public Class frm_Orcamentos_Balcao
                     If X_Atende_Perfil_Requisitos_PAFECF_Por_Estado = True Then
                         ' ################### CONSISTÊNCIA PARA DOCUMENTO IMPRESSO NÃO FISCAL NÃO PODER SER EDITADO OU EXCLUÍDO #################
                         If Verifica_Documento_ImpressoECF_NaoFiscal(Me.Name, lbl_Cod.Text, True) = True Then
+                            Call Loading_Fim(False)
                             Exit Sub
                         End If
                         ' ################### CONSISTÊNCIA PARA DOCUMENTO IMPRESSO FISCAL NÃO PODER SER EDITADO OU EXCLUÍDO ######################
                         If Verifica_Documento_ImpressoECF_Fiscal(Me.Name, lbl_Cod.Text, True) = True Then
+                            Call Loading_Fim(False)
                             Exit Sub
                         End If
                     End If
