@@ -1030,6 +1030,7 @@ Public Class frm_Orcamentos_Cancelar_Dados_Automaticos
                             Call Procedures.GravarMD5("CD_NOTA = " & Cod_Lancamento, "TBL_NOTAS_EMITIDAS")
                         End If
                     End While
+                    leitor_cancelamento.Close()
                 End If
             End If
 
@@ -1042,7 +1043,7 @@ Public Class frm_Orcamentos_Cancelar_Dados_Automaticos
                 frm_Principal.st_Status.Text = "Aguarde... Verificando Financeiro - CR."
                 Application.DoEvents()
 
-                ' Only the first receivable returned is checked for payments, but the DELETE below
+                ' Payments are checked across every receivable of the invoice, and the DELETE below
                 ' removes every receivable of the invoice. These deletes run before
                 ' Transacao_Iniciar, so a later failure does not bring them back.
                 Sql = "SELECT CD_LANCAMENTO FROM DBO.TBL_FINANCEIRO_TITULOS_ARECEBER WHERE (CD_NOTA_EMITIDA = " & Cod_Lancamento & ")"
@@ -1054,11 +1055,14 @@ Public Class frm_Orcamentos_Cancelar_Dados_Automaticos
                     With Rs_Pesquisa
                         .ActiveConnection = ConexaoBd.CnBanco
                         .CursorLocation = CursorLocationEnum.adUseClient
-                        Sql = "SELECT CD_LANCAMENTO FROM DBO.TBL_FINANCEIRO_TITULOS_ARECEBER_BAIXAS WHERE (CD_LANCAMENTO = " & TbPesquisa.Fields("CD_LANCAMENTO").Value & ")"
+                        Sql = "SELECT CD_LANCAMENTO FROM DBO.TBL_FINANCEIRO_TITULOS_ARECEBER_BAIXAS WHERE (CD_LANCAMENTO IN (SELECT CD_LANCAMENTO FROM DBO.TBL_FINANCEIRO_TITULOS_ARECEBER WHERE CD_NOTA_EMITIDA = " & Cod_Lancamento & "))"
                         Call Procedures.Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, , Rs_Pesquisa, Sql)
                         Sql = String.Empty
                         If .RecordCount = 0 Then
-                            Procedures.Deleta_RegTabela("TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS", "CD_LANCAMENTO", TbPesquisa.Fields("CD_LANCAMENTO").Value)
+                            While Not TbPesquisa.EOF
+                                Procedures.Deleta_RegTabela("TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS", "CD_LANCAMENTO", TbPesquisa.Fields("CD_LANCAMENTO").Value)
+                                TbPesquisa.MoveNext()
+                            End While
                             ConexaoBd.CnBanco.Execute("DELETE FROM DBO.TBL_FINANCEIRO_TITULOS_ARECEBER WHERE (CD_NOTA_EMITIDA = " & Cod_Lancamento & ")")
                         End If
 
@@ -1068,6 +1072,8 @@ Public Class frm_Orcamentos_Cancelar_Dados_Automaticos
                             MsgBox("Atenção! Titulo já baixado pelo Financeiro Contas a Receber! Para Cancelar Cancele a Baixa do Titulo.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                             frm_Principal.st_Status.Text = "Titulo Já Baixado pelo Financeiro."
                             Application.DoEvents()
+                            .Close()
+                            TbPesquisa.Close()
                             Exit Sub
                         End If
 
@@ -1109,7 +1115,7 @@ Public Class frm_Orcamentos_Cancelar_Dados_Automaticos
                 Application.DoEvents()
 
                 ' Same rule as the receivables above, applied to payables created by the invoice.
-                ' Only the first payable is checked, every one is deleted, and this also happens
+                ' Every payable is checked and every one is deleted, and this also happens
                 ' outside the transaction.
                 Sql = "SELECT CD_LANCAMENTO FROM DBO.TBL_FINANCEIRO_TITULOS_APAGAR WHERE (CD_NOTA_EMITIDA = " & Cod_Lancamento & ")"
                 Call Procedures.Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, , Rs_Pesquisa1, Sql)
@@ -1120,17 +1126,22 @@ Public Class frm_Orcamentos_Cancelar_Dados_Automaticos
                     With Rs_Pesquisa_2_1
                         .ActiveConnection = ConexaoBd.CnBanco
                         .CursorLocation = CursorLocationEnum.adUseClient
-                        Sql = "SELECT CD_LANCAMENTO FROM DBO.TBL_FINANCEIRO_TITULOS_APAGAR_BAIXAS WHERE (CD_LANCAMENTO = " & Rs_Pesquisa1.Fields("CD_LANCAMENTO").Value & ")"
+                        Sql = "SELECT CD_LANCAMENTO FROM DBO.TBL_FINANCEIRO_TITULOS_APAGAR_BAIXAS WHERE (CD_LANCAMENTO IN (SELECT CD_LANCAMENTO FROM DBO.TBL_FINANCEIRO_TITULOS_APAGAR WHERE CD_NOTA_EMITIDA = " & Cod_Lancamento & "))"
                         Call Procedures.Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, , Rs_Pesquisa_2_1, Sql)
                         Sql = String.Empty
                         If .RecordCount = 0 Then
-                            Procedures.Deleta_RegTabela("TBL_FINANCEIRO_TITULOS_APAGAR_PARCELAS", "CD_LANCAMENTO", Rs_Pesquisa1.Fields("CD_LANCAMENTO").Value)
+                            While Not Rs_Pesquisa1.EOF
+                                Procedures.Deleta_RegTabela("TBL_FINANCEIRO_TITULOS_APAGAR_PARCELAS", "CD_LANCAMENTO", Rs_Pesquisa1.Fields("CD_LANCAMENTO").Value)
+                                Rs_Pesquisa1.MoveNext()
+                            End While
                             ConexaoBd.CnBanco.Execute("DELETE FROM DBO.TBL_FINANCEIRO_TITULOS_APAGAR WHERE (CD_NOTA_EMITIDA = " & Cod_Lancamento & ")")
                         End If
                         If ((.RecordCount > 0)) Then
                             MsgBox("Atenção! Titulo já baixado pelo Financeiro Contas a Pagar! Para Cancelar Cancele a Baixa do Titulo.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                             frm_Principal.st_Status.Text = "Titulo Já Baixado pelo Financeiro."
                             Application.DoEvents()
+                            .Close()
+                            Rs_Pesquisa1.Close()
                             Exit Sub
                         End If
 
@@ -1228,7 +1239,7 @@ Public Class frm_Orcamentos_Cancelar_Dados_Automaticos
                             ConexaoBd.CnBanco.Execute("DELETE FROM DBO.TBL_MATERIAIS_KARDEX_ESTOQUE         WHERE (CD_ORIGEM = 43) AND (CD_LANCAMENTO = " & Cod_Lancamento & ")")
                             ConexaoBd.CnBanco.Execute("DELETE FROM DBO.TBL_MATERIAIS_KARDEX_CUSTO           WHERE (CD_ORIGEM = 43) AND (CD_LANCAMENTO = " & Cod_Lancamento & ")")
                             ConexaoBd.CnBanco.Execute("DELETE FROM DBO.TBL_MATERIAIS_KARDEX_ESTOQUE_LOTES   WHERE (CD_ORIGEM = 43) AND (CD_LANCAMENTO = " & Cod_Lancamento & ")")
-                            ConexaoBd.CnBanco.Execute("DELETE FROM DBO.TBL_MATERIAIS_KARDEX_ESTOQUE_ALMOXARIFADO   WHERE (CD_ORIGEM = 2) AND (CD_LANCAMENTO = " & Cod_Lancamento & ")")
+                            ConexaoBd.CnBanco.Execute("DELETE FROM DBO.TBL_MATERIAIS_KARDEX_ESTOQUE_ALMOXARIFADO   WHERE (CD_ORIGEM = 43) AND (CD_LANCAMENTO = " & Cod_Lancamento & ")")
                         End If
                         If Rs_Pesquisa_3.Fields("CD_OPERACAO").Value = 1 Then
                             ConexaoBd.CnBanco.Execute("PROCEDURE_CALCULA_ESTOQUE " & Rs_Pesquisa_3.Fields("CD_EMPRESA").Value & ", 2," &
@@ -1407,8 +1418,12 @@ Public Class frm_Orcamentos_Cancelar_Dados_Automaticos
 
         Catch ex As Exception
 
-            ' The transaction is not cancelled in this handler. The error reaches the cascade only
+            ' Any open transaction is cancelled in this handler. The error reaches the cascade only
             ' as a message, so the next step still runs.
+            Try
+                Call Procedures.Transacao_Cancelar(Me)
+            Catch
+            End Try
             LogCancelarNotasCascata.Append(String.Format("Exception:{0}", ex.ToString))
 
             Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod.Name, Me.Name)
@@ -1544,6 +1559,7 @@ Public Class frm_Orcamentos_Cancelar_Dados_Automaticos
                             ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO SET DS_MOTIVO_CANCELAMENTO = '" & Replace(Ds_Motivo, "'", "''") & "' WHERE CD_LANCAMENTO = " & Cod_Lancamento)
                         End If
                     End While
+                    leitor_cancelamento.Close()
                     ' Unlike the transfer routine, GravarMD5 runs once after the xJust loop, even
                     ' when no xJust was found.
                     Call Procedures.GravarMD5("CD_LANCAMENTO = " & Cod_Lancamento, "TBL_NOTAS_FATURAMENTO")
@@ -1568,7 +1584,7 @@ Public Class frm_Orcamentos_Cancelar_Dados_Automaticos
 
                 frm_Principal.st_Status.Text = "Aguarde... Verificando Títulos a Receber."
                 Application.DoEvents()
-                ' Only the first receivable of the invoice is processed. Its dependent rows are
+                ' Each receivable of the invoice is processed in turn. Its dependent rows are
                 ' deleted and then the title itself.
                 Sql = "SELECT CD_LANCAMENTO FROM DBO.TBL_FINANCEIRO_TITULOS_ARECEBER WHERE (CD_NOTA_FATURAMENTO = " & Cod_Lancamento & ")"
                 Call Procedures.Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, , Rs_Pesquisa_2, Sql)
@@ -1576,6 +1592,7 @@ Public Class frm_Orcamentos_Cancelar_Dados_Automaticos
                 Sql = String.Empty
 
                 If .RecordCount > 0 Then
+                  While Not Rs_Pesquisa_2.EOF
 
                     frm_Principal.st_Status.Text = "Aguarde... Verificando Baixa Títulos a Receber."
                     Application.DoEvents()
@@ -1634,6 +1651,8 @@ Public Class frm_Orcamentos_Cancelar_Dados_Automaticos
                     Call Procedures.Deleta_RegTabela("TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS", "CD_LANCAMENTO ", Rs_Pesquisa_2.Fields("CD_LANCAMENTO").Value)
 
                     ConexaoBd.CnBanco.Execute("DELETE FROM DBO.TBL_FINANCEIRO_TITULOS_ARECEBER WHERE (CD_LANCAMENTO = " & Rs_Pesquisa_2.Fields("CD_LANCAMENTO").Value & ")")
+                    Rs_Pesquisa_2.MoveNext()
+                  End While
 
                 End If
 
@@ -1683,6 +1702,8 @@ Public Class frm_Orcamentos_Cancelar_Dados_Automaticos
                                 MsgBox("Atenção! Titulo já baixado pelo Financeiro da GNRE! Para Cancelar Cancele a Baixa do Titulo da GNRE.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                                 frm_Principal.st_Status.Text = "Titulo Já Baixado pelo Financeiro."
                                 Application.DoEvents()
+                                .Close()
+                                Rs_Pesquisa_2.Close()
                                 Exit Sub
                             End If
                             .Close()
@@ -1870,6 +1891,10 @@ Public Class frm_Orcamentos_Cancelar_Dados_Automaticos
 
         Catch ex As Exception
 
+            Try
+                Call Procedures.Transacao_Cancelar(Me)
+            Catch
+            End Try
             LogCancelarNotasCascata.Append(String.Format("Exception:{0}", ex.ToString))
 
             Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod.Name, Me.Name)
