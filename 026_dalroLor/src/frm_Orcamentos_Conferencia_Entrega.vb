@@ -673,7 +673,7 @@ Public Class frm_Orcamentos_Conferencia_Entrega
             frm_Principal.st_Status.Text = "Aguarde... Atualizando Dados."
             Application.DoEvents()
 
-            CnBanco.Execute("UPDATE DBO.TMP_ORCAMENTOS_ITENS_CONTROLE_ENTREGA SET X_GERAR = 1")
+            CnBanco.Execute("UPDATE DBO.TMP_ORCAMENTOS_ITENS_CONTROLE_ENTREGA SET X_GERAR = 1 WHERE CD_USUARIO = " & Codigo_Usuario)
 
             ' The grid reloads because the checkbox state lives in the TMP table.
             Call Carrega_Grid()
@@ -688,7 +688,7 @@ Public Class frm_Orcamentos_Conferencia_Entrega
             frm_Principal.st_Status.Text = "Aguarde... Atualizando Dados."
             Application.DoEvents()
 
-            CnBanco.Execute("UPDATE DBO.TMP_ORCAMENTOS_ITENS_CONTROLE_ENTREGA SET X_GERAR = 0")
+            CnBanco.Execute("UPDATE DBO.TMP_ORCAMENTOS_ITENS_CONTROLE_ENTREGA SET X_GERAR = 0 WHERE CD_USUARIO = " & Codigo_Usuario)
 
             Call Carrega_Grid()
             Call Carrega_Grid_Entregues()
@@ -1077,6 +1077,7 @@ Public Class frm_Orcamentos_Conferencia_Entrega
             Dim Qtd_Produto As String = ""
 
             With System.IO.File.OpenText(Ds_Arquivo)
+              Try
                 Dim d As String = .ReadLine()
                 Dim cancelar As New CancelEventArgs()
 
@@ -1108,7 +1109,9 @@ Public Class frm_Orcamentos_Conferencia_Entrega
 
                     d = .ReadLine()
                 Loop
+              Finally
                 .Close()
+              End Try
             End With
 
             ' With inconsistencies, the panel takes the place of the delivered grid. It is cleared
