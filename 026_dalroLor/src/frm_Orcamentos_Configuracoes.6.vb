@@ -491,12 +491,11 @@ Partial Public Class frm_Orcamentos_Configuracoes
                     .ActiveConnection = CnBanco
                     .CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
-                    ' The branch is looked up under Codigo_Empresa, not the code typed in
-                    ' txt_Empresa.
+                    ' The branch is looked up under the company code typed in txt_Empresa.
                     SQL = "SELECT DS_FILIAL " &
                           "FROM DBO.TBL_EMPRESAS_FILIAIS " &
                           "WHERE CD_FILIAL = " & txt_Filial.Text &
-                          " AND CD_EMPRESA = " & Codigo_Empresa
+                          " AND CD_EMPRESA = " & Val(txt_Empresa.Text)
                 End With
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbCliFor, SQL)
                 SQL = String.Empty
