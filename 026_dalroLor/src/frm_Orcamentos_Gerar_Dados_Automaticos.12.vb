@@ -15,6 +15,7 @@ Partial Public Class frm_Orcamentos_Gerar_Dados_Automaticos
     Private Function Documento_NotaFiscal_Numero(ByVal X_NFe As Boolean, ByRef Nr_Documento_NF As String, ByVal Cod_Filial As String, ByVal Cod_Serie_NF As String, ByVal Cod_Lancamento_NF As String) As Byte
 
         Dim Ok_Nr_Nota_Gerado As Long = 1
+        Dim Em_Transacao As Boolean = False
 
         ' CRIANDO A CONEXAO COM O BANCO 
         Dim CnAux As New ADODB.Connection
@@ -70,8 +71,10 @@ Partial Public Class frm_Orcamentos_Gerar_Dados_Automaticos
                             ' The counter update runs on the separate connection inside its own
                             ' transaction.
                             CnAux.BeginTrans()
+                            Em_Transacao = True
                             CnAux.Execute("UPDATE DBO.TBL_EMPRESAS_FILIAIS_SERIE_NOTAS SET NR_ULTIMA_NOTA = " & Codigo_Numerico(Nr_Documento_NF) & " WHERE (CD_SERIE = " & Codigo_Numerico(Cod_Serie_NF) & ") AND (CD_EMPRESA = " & Codigo_Empresa & ") AND (CD_FILIAL = " & Codigo_Numerico(Cod_Filial) & ")")
                             CnAux.CommitTrans()
+                            Em_Transacao = False
                             CnAux.Close()
                             CnAux = Nothing
 
@@ -143,6 +146,14 @@ Partial Public Class frm_Orcamentos_Gerar_Dados_Automaticos
         Catch ex As Exception
             Ok_Nr_Nota_Gerado = 0
             Documento_NotaFiscal_Numero = CByte(Ok_Nr_Nota_Gerado)
+        Finally
+            Try
+                If CnAux IsNot Nothing AndAlso CnAux.State <> ObjectStateEnum.adStateClosed Then
+                    If Em_Transacao Then CnAux.RollbackTrans()
+                    CnAux.Close()
+                End If
+            Catch
+            End Try
         End Try
 
     End Function
@@ -336,6 +347,8 @@ Partial Public Class frm_Orcamentos_Gerar_Dados_Automaticos
                 Else
                     Documento_Verifica_Parcela = CLng(.Fields(Ds_Campo_Gerar_NF).Value)
                 End If
+
+                .Close()
 
             End With
 
