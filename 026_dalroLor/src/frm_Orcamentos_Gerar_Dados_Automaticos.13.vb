@@ -206,6 +206,8 @@ Partial Public Class frm_Orcamentos_Gerar_Dados_Automaticos
                         ' negative leftover is never made smaller.
                         Pr_Parcela = CDbl(Format(Total_NF - (VIr_Parcela * .RecordCount), "0.00"))
                         Pr_Parcela = Int(Pr_Parcela * 100)
+                        'SOMAR VALOR ADICIONAL FIXO EM CADA PARCELA
+                        If CDbl(Valor_Adicional) > 0.0# Then VIr_Parcela = VIr_Parcela + CDbl(Valor_Adicional)
                     End If
 
                     'GRAVA PARCELAS
