@@ -14,11 +14,12 @@ Partial Public Class frm_Orcamentos_Gerar_Dados_Automaticos
     ''' </summary>
     Private Function Documento_Status(ByVal Cod_Lancamento_NF As String) As Byte
 
+        Dim RsTemp As New ADODB.Recordset
+
         Try
 
             If IsNumeric(Cod_Lancamento_NF) = False Then Exit Try
 
-            Dim RsTemp As New ADODB.Recordset
             Dim SQL As String = ""
 
             With RsTemp
@@ -36,6 +37,8 @@ Partial Public Class frm_Orcamentos_Gerar_Dados_Automaticos
 
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            Fechar_RecordSet_Aberto(RsTemp)
         End Try
 
     End Function
@@ -45,6 +48,9 @@ Partial Public Class frm_Orcamentos_Gerar_Dados_Automaticos
     ''' </summary>
     Private Function Gera_Contas_AReceber(ByVal X_Movimenta_Limite_Credito As Boolean, ByVal Cod_Moeda As String, ByVal Vl_Cotacao As String,
                                           ByVal Cod_Lancamento_NF As String, ByVal Num_Documento As String) As Boolean
+        Dim RsTemp_SEL As New ADODB.Recordset
+        Dim RsTemp_LAN As New ADODB.Recordset
+        Dim RsTemp_PRC As New ADODB.Recordset
         Try
 
             Dim Cod_Lancamento As Long = 0
@@ -57,7 +63,6 @@ Partial Public Class frm_Orcamentos_Gerar_Dados_Automaticos
             ' DoEvents lets the status bar repaint before each slow database step.
             Application.DoEvents()
 
-            Dim RsTemp_SEL As New ADODB.Recordset
             Dim SQL As String = ""
 
             With RsTemp_SEL
@@ -94,7 +99,7 @@ Partial Public Class frm_Orcamentos_Gerar_Dados_Automaticos
                     ' Foreign currency is used only when the currency code is numeric and the rate
                     ' is above zero. The same test must be kept in the instalment loop so the
                     ' header and instalments agree.
-                    If IsNumeric(Cod_Moeda) = True And Vl_Cotacao > 0 Then
+                    If IsNumeric(Cod_Moeda) = True AndAlso Vl_Cotacao > 0 Then
                         'Gerar a Conta A Receber Com Moeda Estrangeira
                         ConexaoBd.CnBanco.Execute("INSERT INTO DBO.TBL_FINANCEIRO_TITULOS_ARECEBER(CD_EMPRESA, CD_FILIAL, CD_CLIENTE, CD_VENDEDOR, CD_CARTEIRA, CD_FORMA_PAGAMENTO, CD_NOTA_FATURAMENTO, " &
                                                    "   CD_ORIGEM_DADOS, CD_USUARIO, CD_USUARIOAT, DT_EMISSAO, DT_LANCAMENTO, NR_PARCELAS, DS_OBS, NR_DOCUMENTO, VL_TITULO, CD_MOEDA, VL_TITULO_MOEDA, " &
@@ -131,8 +136,6 @@ Partial Public Class frm_Orcamentos_Gerar_Dados_Automaticos
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Código Gerado pelo Cabeçalho."
             Application.DoEvents()
 
-            Dim RsTemp_LAN As New ADODB.Recordset
-
             With RsTemp_LAN
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseServer
@@ -164,8 +167,6 @@ Partial Public Class frm_Orcamentos_Gerar_Dados_Automaticos
             frm_Principal.st_Status.Text = "Aguarde... Gerando Parcelas do Titulos a Receber."
             Application.DoEvents()
 
-            Dim RsTemp_PRC As New ADODB.Recordset
-
             With RsTemp_PRC
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseServer
@@ -182,7 +183,7 @@ Partial Public Class frm_Orcamentos_Gerar_Dados_Automaticos
                 Do While RsTemp_PRC.EOF <> True
                     'Gerar Todas as Parcelas
                     If X_Gerar_Outras = False Then
-                        If IsNumeric(Cod_Moeda) = True And Vl_Cotacao > 0 Then
+                        If IsNumeric(Cod_Moeda) = True AndAlso Vl_Cotacao > 0 Then
 
                             'Gerar a Conta A Receber Com Moeda Estrangeira
                             ConexaoBd.CnBanco.Execute("INSERT INTO DBO.TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS(    CD_LANCAMENTO,           CD_CARTEIRA," &
@@ -238,7 +239,15 @@ Partial Public Class frm_Orcamentos_Gerar_Dados_Automaticos
             ' adding the instalments.
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Gera_Contas_AReceber = False
+        Finally
+            Fechar_RecordSet_Aberto(RsTemp_SEL)
+            Fechar_RecordSet_Aberto(RsTemp_LAN)
+            Fechar_RecordSet_Aberto(RsTemp_PRC)
         End Try
 
     End Function
+
+    Private Sub Fechar_RecordSet_Aberto(ByVal Rs As ADODB.Recordset)
+        If Rs IsNot Nothing AndAlso (Rs.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then Rs.Close()
+    End Sub
 End Class
