@@ -27,6 +27,8 @@ Partial Public Class frm_Orcamentos_Gerar_Dados_Automaticos
                 Procedures.Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst_Fatura, SQL)
                 SQL = String.Empty
                 If .RecordCount > 0 Then
+                    .Close()
+                    Rst_Fatura = Nothing
                     Return True
                 End If
 
@@ -266,9 +268,11 @@ Partial Public Class frm_Orcamentos_Gerar_Dados_Automaticos
                 ' Type 0 counts as cash. A code with no row makes this field read fail; the error
                 ' is reported and the function returns its default of False.
                 If .Fields("CD_TIPO_PAGAMENTO").Value = 0 Then
+                    .Close()
                     Return True
                 End If
 
+                .Close()
                 Return False
 
             End With
