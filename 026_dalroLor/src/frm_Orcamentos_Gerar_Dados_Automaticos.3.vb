@@ -364,6 +364,8 @@ Partial Public Class frm_Orcamentos_Gerar_Dados_Automaticos
                     sFilialOrigem = Funcoes.Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "CD_FILIAL_ORIGEM_TRANSFERENCIA", "TBL_CONFIGURACOES_ORCAMENTOS", "CD_EMPRESA = " & rs.Fields("CD_EMPRESA").Value & " AND CD_FILIAL = " & rs.Fields("CD_FILIAL").Value, "", "")
                 End If
 
+                If .State = 1 Then .Close()
+
             End With
 
         Catch ex As Exception
