@@ -66,6 +66,7 @@ Partial Public Class frm_Orcamentos_Gerar_Dados_Automaticos
                         Sql = String.Empty
 
                         If .RecordCount > 0 Then
+                            Do While Not .EOF
                             ' The credit-limit, customer-advance and origin-11 cost rows that
                             ' point at this payment are deleted before the payment row they
                             ' reference.
@@ -78,6 +79,8 @@ Partial Public Class frm_Orcamentos_Gerar_Dados_Automaticos
                             ' The second delete drops every remaining payment row with the same
                             ' installment number, whatever its CD_ITEM.
                             Deleta_Dados("TBL_FINANCEIRO_TITULOS_ARECEBER_BAIXAS", "(CD_LANCAMENTO = " & rsLocal.Fields("CD_LANCAMENTO").Value & ") AND (NR_PARCELA = " & rsBaixa.Fields("NR_PARCELA").Value & ")")
+                                .MoveNext()
+                            Loop
                         End If
                     End With
 
@@ -153,6 +156,8 @@ Partial Public Class frm_Orcamentos_Gerar_Dados_Automaticos
                                 frm_Principal.st_Status.Text = "Titulo Já Baixado pelo Financeiro."
                                 Application.DoEvents()
 
+                                .Close()
+                                rsLocal.Close()
                                 Exit Sub
                             End If
 
@@ -323,6 +328,7 @@ Partial Public Class frm_Orcamentos_Gerar_Dados_Automaticos
         Catch ex As Exception
             ' The error message carries this method's name so the failing step can be traced to
             ' the cancellation routine.
+            Transacao_Cancelar(Me)
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
