@@ -222,13 +222,10 @@ Partial Public Class frm_Orcamentos_Gerar_Dados_Automaticos
                         Application.DoEvents()
 
                         ' The receiving branch's default warehouse is the fallback. It is read
-                        ' once, before the loop, from the first item only, and then used for every
-                        ' item. Example: first item destination 5, second item NULL, so both items
-                        ' get 5.
+                        ' once, before the loop. Each item's own destination, when present,
+                        ' replaces it for that item only.
                         Almoxarifado_Num = Busca_Campo_Tabela(MethodBase.GetCurrentMethod.Name, Me.Name, "CD_ALMOXARIFADO_PADRAO", "TBL_EMPRESAS_FILIAIS", "CD_EMPRESA = " & Variaveis.Codigo_Empresa & " AND CD_FILIAL = " & Codigo_Filial_NF, "", "")
-                        If Not IsDBNull(RdoConsulta!CD_ALMOFARIDAO_DESTINO.Value) Then
-                            Almoxarifado_Num = CStr(RdoConsulta!CD_ALMOFARIDAO_DESTINO.Value)
-                        End If
+                        Dim Almoxarifado_Padrao As String = Almoxarifado_Num
 
                         frm_Principal.st_Status.Text = "Aguarde... Importando Materiais."
                         Application.DoEvents()
@@ -238,6 +235,11 @@ Partial Public Class frm_Orcamentos_Gerar_Dados_Automaticos
                         ' after the last item.
                         While Not RdoConsulta.EOF
                             Dim cnx As ADODB.Connection = ConexaoBd.CnBanco
+
+                            Almoxarifado_Num = Almoxarifado_Padrao
+                            If Not IsDBNull(RdoConsulta!CD_ALMOFARIDAO_DESTINO.Value) Then
+                                Almoxarifado_Num = CStr(RdoConsulta!CD_ALMOFARIDAO_DESTINO.Value)
+                            End If
 
                             ' Text values have single quotes doubled. Numbers have their decimal
                             ' comma turned into a dot for SQL, so 12,5 is written as 12.5.
@@ -330,8 +332,8 @@ Partial Public Class frm_Orcamentos_Gerar_Dados_Automaticos
                         Application.DoEvents()
 
                         Dim cnx6 As ADODB.Connection = ConexaoBd.CnBanco
-                        ' This accounting run uses the issuing branch (Nota_Emitida.CD_FILIAL).
-                        Dim Dim_Contabil As String = "SP_CONTABIL_CONTABILIZAR " & CStr(Codigo_Entrada) & ", 30," & CStr(Nota_Emitida.CD_FILIAL) & ", 1, 1"
+                        ' This accounting run uses the receiving branch (Codigo_Filial_NF).
+                        Dim Dim_Contabil As String = "SP_CONTABIL_CONTABILIZAR " & CStr(Codigo_Entrada) & ", 30," & Codigo_Filial_NF & ", 1, 1"
                         Dim CampoSaida6 As Object = Missing.Value
                         cnx6.Execute(Dim_Contabil, CampoSaida6)
                     End If
@@ -469,7 +471,7 @@ Partial Public Class frm_Orcamentos_Gerar_Dados_Automaticos
                         If X_Forma_Pagamento <> 0 Then
                             ' Contabilização
                             Dim cnx9 As ADODB.Connection = ConexaoBd.CnBanco
-                            ' Unlike the run above, this one uses the receiving branch
+                            ' Like the run above, this one uses the receiving branch
                             ' (Codigo_Filial_NF).
                             Dim Dim_Contabil As String = "SP_CONTABIL_CONTABILIZAR " & CStr(Codigo_Entrada) & ", 30," & Codigo_Filial_NF & ", 1, 1"
                             Dim CampoSaida9 As Object = Missing.Value
