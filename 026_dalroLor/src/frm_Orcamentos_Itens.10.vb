@@ -331,6 +331,7 @@ Partial Public Class frm_Orcamentos_Itens
     ''' the material level may replace the unit price.
     ''' </summary>
     Private Sub Get_lbl_Desconto_Condicao_Especial(Optional X_Somente_Pesquisar As Boolean = False)
+        Dim rs As Recordset = Nothing
         Try
             Dim RESPOSTA As String = ""
 
@@ -361,7 +362,7 @@ Partial Public Class frm_Orcamentos_Itens
                 Exit Sub
             End If
 
-            Dim rs As Recordset = New Recordset
+            rs = New Recordset
             Dim comando As String = ""
 
             With rs
@@ -430,10 +431,14 @@ Partial Public Class frm_Orcamentos_Itens
 
             Formata_Campos()
 
-            ' This writes the main form's status bar, not this form's st_Status.
+            ' This writes both the main form's status bar and this form's st_Status.
             frm_Principal.st_Status.Text = "Pronto."
+            st_Status.Text = "Pronto."
 
         Catch ex As Exception
+            If rs IsNot Nothing AndAlso rs.State = 1 Then
+                rs.Close()
+            End If
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
