@@ -8,6 +8,7 @@ Partial Public Class frm_Orcamentos_Itens
     ''' searching, fills unit price, discount rate and discount amount.
     ''' </summary>
     Private Sub Get_Condicao_Especial(Optional ByVal X_Somente_Pesquisar As Boolean = False)
+        Dim rsConta As ADODB.Recordset = Nothing
         Try
 
             X_Produto_Condicao_Especial = False
@@ -53,7 +54,7 @@ Partial Public Class frm_Orcamentos_Itens
             frm_Principal.st_Status.Text = "Aguarde... Condições Especiais Produto."
             Application.DoEvents()
 
-            Dim rsConta As New ADODB.Recordset
+            rsConta = New ADODB.Recordset
             Dim Consulta_Sql As String = ""
 
             With rsConta
@@ -100,7 +101,8 @@ Partial Public Class frm_Orcamentos_Itens
                         Consulta_Sql = "SELECT VL_VENDA, PR_DESCONTO FROM DBO.TBL_ENTIDADES_CONDICOES_ESPECIAIS WHERE (CD_ENTIDADE = " & frm_Orcamentos.txt_Cliente.Text & ") AND (CD_FORMA_PAGAMENTO = " & ID_FORMA_PAGAMENTO & ") AND (CD_SUBGRUPO = " & ID_SUBGRUPO & ")"
                         Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rsConta, Consulta_Sql)
                         Consulta_Sql = String.Empty
-                        If .RecordCount > 0 Then
+                    End If
+                    If IsNumeric(ID_SUBGRUPO) AndAlso .RecordCount > 0 Then
                             If Not X_Somente_Pesquisar Then
                                 If CDbl(.Fields("VL_VENDA").Value) > 0 Then
                                     txt_VlUnitario.Text = .Fields("VL_VENDA").Value
@@ -135,7 +137,6 @@ Partial Public Class frm_Orcamentos_Itens
                                 Vl_Unitario_Condicao_Especial = .Fields("VL_VENDA").Value
                             End If
                         End If
-                    End If
                 End If
                 .Close()
             End With
@@ -149,6 +150,7 @@ Partial Public Class frm_Orcamentos_Itens
             ' On error the status bar is not reset to "Pronto.", and the fields keep whatever was
             ' written before the failure.
             Call Trata_Erros(ex.Message() & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            If rsConta IsNot Nothing AndAlso rsConta.State = ADODB.ObjectStateEnum.adStateOpen Then rsConta.Close()
         End Try
     End Sub
 
@@ -227,7 +229,7 @@ Partial Public Class frm_Orcamentos_Itens
                                     Call Get_Cotacao_Moeda_Tabela_Preco(.Fields("CD_MOEDA").Value, frm_Orcamentos.txt_DtEmissao.Text, txt_VlUnitario.Text)
                                 End If
                                 'Fim Busca Cotação Moeda
-                                If txt_PrDesconto.Text > 0 Then
+                                If txt_PrDesconto.Text > 0 And txt_NrQuantidade.Text <> "" Then
                                     ' This is reached only when the rate is above zero; a zero
                                     ' rate leaves txt_VlDesconto unchanged. For example, 12.50 * 8
                                     ' * (5 / 100) = 5.
@@ -265,7 +267,7 @@ Partial Public Class frm_Orcamentos_Itens
                                         Call Get_Cotacao_Moeda_Tabela_Preco(.Fields("CD_MOEDA").Value, frm_Orcamentos.txt_DtEmissao.Text, txt_VlUnitario.Text)
                                     End If
                                     'Fim Busca Cotação Moeda
-                                    If txt_PrDesconto.Text > 0 Then
+                                    If txt_PrDesconto.Text > 0 And txt_NrQuantidade.Text <> "" Then
                                         txt_VlDesconto.Text = txt_VlUnitario.Text * txt_NrQuantidade.Text * (txt_PrDesconto.Text / 100)
                                     End If
                                     If X_Validar_Comissao_Tabela_Preco = True Then
@@ -296,7 +298,7 @@ Partial Public Class frm_Orcamentos_Itens
                                             Call Get_Cotacao_Moeda_Tabela_Preco(.Fields("CD_MOEDA").Value, frm_Orcamentos.txt_DtEmissao.Text, txt_VlUnitario.Text)
                                         End If
                                         'Fim Busca Cotação Moeda
-                                        If txt_PrDesconto.Text > 0 Then
+                                        If txt_PrDesconto.Text > 0 And txt_NrQuantidade.Text <> "" Then
                                             txt_VlDesconto.Text = txt_VlUnitario.Text * txt_NrQuantidade.Text * (txt_PrDesconto.Text / 100)
                                         End If
                                         If X_Validar_Comissao_Tabela_Preco = True Then
