@@ -69,6 +69,8 @@ Partial Public Class frm_Orcamentos_Itens
             ' With no item rows the loop is skipped, but the recordset is still closed and the
             ' screen reloaded.
             If TbRegistros.RecordCount > 0 Then
+                CnBanco.BeginTrans()
+                Try
                 Do While Not TbRegistros.EOF
                     ' The price text has its commas turned into dots so SQL reads a decimal point,
                     ' e.g. "12,50" is sent as 12.50; this works only while the value carries no
@@ -82,6 +84,12 @@ Partial Public Class frm_Orcamentos_Itens
 
                     TbRegistros.MoveNext()
                 Loop
+                CnBanco.CommitTrans()
+                Catch
+                    CnBanco.RollbackTrans()
+                    If TbRegistros.State = ADODB.ObjectStateEnum.adStateOpen Then TbRegistros.Close()
+                    Throw
+                End Try
             End If
 
             TbRegistros.Close()
@@ -155,6 +163,8 @@ Partial Public Class frm_Orcamentos_Itens
             Sql = String.Empty
 
             If TbRegistros.RecordCount > 0 Then
+                CnBanco.BeginTrans()
+                Try
                 Do While Not TbRegistros.EOF
                     ' Same two-step update as the average-cost routine, but the price comes from
                     ' the product catalogue and the material code must convert to a Long or CLng
@@ -166,6 +176,12 @@ Partial Public Class frm_Orcamentos_Itens
 
                     TbRegistros.MoveNext()
                 Loop
+                CnBanco.CommitTrans()
+                Catch
+                    CnBanco.RollbackTrans()
+                    If TbRegistros.State = ADODB.ObjectStateEnum.adStateOpen Then TbRegistros.Close()
+                    Throw
+                End Try
             End If
 
             TbRegistros.Close()
