@@ -15,10 +15,10 @@ Partial Public Class frm_Orcamentos_Itens
                     ' CD_CARTEIRA = 0.
                     Dim ValorMinimoCarteira = Funcoes.Busca_Campo_Tabela(Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, "VL_MINIMO_ORCAMENTOS", "TBL_FINANCEIRO_CARTEIRA", "CD_CARTEIRA = " & Val(frm_Orcamentos.txt_Carteira.Text), "", "")
                     Dim ValorOrcamento = Funcoes.Busca_Campo_Tabela(Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, "VL_MATERIAIS", "TBL_ORCAMENTOS", "CD_ORCAMENTO = " & Val(frm_Orcamentos.lbl_Cod.Text), "", "")
-                    ' A minimum of zero or less turns the check off. A non-numeric lookup result
-                    ' makes CDbl throw, and the handler logs it without cancelling the close.
-                    If CDbl(ValorMinimoCarteira) > 0 Then
-                        If CDbl(ValorOrcamento) < CDbl(ValorMinimoCarteira) Then
+                    ' A minimum of zero or less turns the check off. A non-numeric minimum also
+                    ' turns it off, and a non-numeric quote total counts as below the minimum.
+                    If IsNumeric(ValorMinimoCarteira) AndAlso CDbl(ValorMinimoCarteira) > 0 Then
+                        If Not IsNumeric(ValorOrcamento) OrElse CDbl(ValorOrcamento) < CDbl(ValorMinimoCarteira) Then
                             If MsgBox("Valor Total do Orçamento é Inferior ao Mínimo Configurado para a Carteira Atual." & ControlChars.NewLine &
                                       "Verifique o Total do Orçamento!" & ControlChars.NewLine &
                                       "Deseja Efetuar Liberação?",
