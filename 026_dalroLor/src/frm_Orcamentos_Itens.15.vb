@@ -98,12 +98,12 @@ Partial Public Class frm_Orcamentos_Itens
                 ' can report -1 and the totals would never load.
                 .CursorLocation = CursorLocationEnum.adUseClient
 
-                sSql = "SELECT NR_QUANTIDADE, ISNULL(VL_PIS,0) AS VL_PIS, ISNULL(VL_COFINS,0) AS VL_COFINS, " & _
-                "ISNULL(VL_TOTAL,0) AS VL_PRODUTOS, ISNULL(VL_BASE_ICMS,0) AS VL_BASE_ICMS, ISNULL(VL_BASE_ICMS_SUBST,0) AS VL_BASE_ICMS_SUBST, " & _
-                "ISNULL(VL_ICMS,0) AS VL_ICMS, ISNULL(VL_IPI,0) AS VL_IPI, ISNULL(VL_ICMS_SUBST,0)  AS VL_ICMS_SUBST, " & _
-                "ISNULL(VL_DESCONTO,0) AS VL_DESCONTO " & _
+                sSql = "SELECT SUM(NR_QUANTIDADE) AS NR_QUANTIDADE, SUM(ISNULL(VL_PIS,0)) AS VL_PIS, SUM(ISNULL(VL_COFINS,0)) AS VL_COFINS, " & _
+                "SUM(ISNULL(VL_TOTAL,0)) AS VL_PRODUTOS, SUM(ISNULL(VL_BASE_ICMS,0)) AS VL_BASE_ICMS, SUM(ISNULL(VL_BASE_ICMS_SUBST,0)) AS VL_BASE_ICMS_SUBST, " & _
+                "SUM(ISNULL(VL_ICMS,0)) AS VL_ICMS, SUM(ISNULL(VL_IPI,0)) AS VL_IPI, SUM(ISNULL(VL_ICMS_SUBST,0))  AS VL_ICMS_SUBST, " & _
+                "SUM(ISNULL(VL_DESCONTO,0)) AS VL_DESCONTO " & _
                 "FROM DBO.SEL_ORCAMENTOS_ITENS " & _
-                "WHERE (CD_ORCAMENTO = " & CLng(ed_Orcamento.Text) & ")" & sWhere
+                "WHERE (CD_ORCAMENTO = " & CLng(ed_Orcamento.Text) & ")" & sWhere & " GROUP BY CD_ORCAMENTO"
 
                 .Open(sSql, , CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockReadOnly)
 
@@ -477,7 +477,7 @@ Partial Public Class frm_Orcamentos_Itens
     Private Function ObterValorUnitarioSt(Optional cdProduto As Integer = 0) As Decimal
 
         Dim objValorUnitarioSt = New ValorUnitarioSt()
-        objValorUnitarioSt.callObterValorUnitarioStOrcamento(ed_Orcamento.Text, txt_Produto.Text)
+        Return objValorUnitarioSt.callObterValorUnitarioStOrcamento(ed_Orcamento.Text, txt_Produto.Text)
 
     End Function
 
