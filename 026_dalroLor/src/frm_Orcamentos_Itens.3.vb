@@ -158,7 +158,7 @@ Partial Public Class frm_Orcamentos_Itens
         Dim SQL As String
         Dim CME As String
         Dim CD_MATERIAL As String
-        Dim rst_Cme, rst_Cme_SubGrupo, rst_Cme_Filial As Recordset
+        Dim rst, rst_Cme, rst_Cme_SubGrupo, rst_Cme_Filial As Recordset
         Try
             CD_MATERIAL = txt_Produto.Text
             If IsNumeric(CD_MATERIAL) = True Then
@@ -166,7 +166,7 @@ Partial Public Class frm_Orcamentos_Itens
                 CME = ""
 
                 'VERIFICA NATUREZA ESTOQUE SE TEM CADASTRO NO MATERIAL CME_EMPRESA
-                Dim rst As New Recordset
+                rst = New Recordset
                 With rst
                     .ActiveConnection = ConexaoBd.CnBanco
                     ' A client-side cursor (3) is needed so RecordCount gives a real count; only
@@ -288,9 +288,17 @@ Partial Public Class frm_Orcamentos_Itens
             Busca_CME_Natureza = String.Empty
 
         Catch ex As Exception
+            FecharRecordSet(rst)
+            FecharRecordSet(rst_Cme)
+            FecharRecordSet(rst_Cme_SubGrupo)
+            FecharRecordSet(rst_Cme_Filial)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Function
+
+    Private Sub FecharRecordSet(ByVal rs As Recordset)
+        If rs IsNot Nothing AndAlso rs.State = 1 Then rs.Close()
+    End Sub
 
     'permissao de edição/exclusão de itens levando em consideração a situação da Casta do Cliente.
     Private Function ValidarEdicaoPermissaoSituacao(acao As String) As Boolean
