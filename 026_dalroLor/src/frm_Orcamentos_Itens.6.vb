@@ -53,7 +53,7 @@ Partial Public Class frm_Orcamentos_Itens
 
             TSql = String.Empty
 
-            If IsNothing(TbOrcamentoItens.Fields("CD_MATERIAL").Value) = False AndAlso IsNumeric(TbOrcamentoItens.Fields("CD_MATERIAL").Value) = True Then
+            If Not TbOrcamentoItens.EOF AndAlso IsNothing(TbOrcamentoItens.Fields("CD_MATERIAL").Value) = False AndAlso IsNumeric(TbOrcamentoItens.Fields("CD_MATERIAL").Value) = True Then
                 X_Unidade_Inteira = Get_Unidade_Inteira(TbOrcamentoItens.Fields("CD_MATERIAL").Value)
             End If
 
@@ -297,9 +297,8 @@ Partial Public Class frm_Orcamentos_Itens
                 End If
 
                 ' This replaces the label text, and the stock figures are appended after it, so
-                ' this line must run first. CDbl on a NULL value throws, and the Catch then ends
-                ' the load before the grids and totals are filled.
-                lbl_Estoque.Text = "Vl. Mínimo Venda: " & Format(CDbl(Rst.Fields("VL_MINIMO_VENDA").Value), "#,#### #0.00000")
+                ' this line must run first. A NULL or non-numeric value leaves the figure blank.
+                lbl_Estoque.Text = "Vl. Mínimo Venda: " & If(IsNumeric(Rst.Fields("VL_MINIMO_VENDA").Value), Format(CDbl(Rst.Fields("VL_MINIMO_VENDA").Value), "#,#### #0.00000"), "")
 
                 If IsNumeric(Rst.Fields("CD_OBRA").Value) Then
                     txt_obra.Text = Rst.Fields("CD_OBRA").Value
@@ -358,6 +357,8 @@ Partial Public Class frm_Orcamentos_Itens
             Carrega_Totais_Itens()
 
             Call Controla_Botoes(4)
+
+            Loading_Fim(False)
 
             My.Forms.frm_Principal.st_Status.Text = "Pronto."
 
