@@ -156,7 +156,7 @@ Partial Public Class frm_Orcamentos_Parcelas
                             Habilita_Campo(1, Me)
                             btn_Salvar.Enabled = True
                             btn_Editar.Enabled = False
-                            If TbPermissoes.Fields("Insert_").Value = True Then
+                            If TbPermissoes.Fields("Delete_").Value = True Then
                                 btn_Excluir.Enabled = True
                             Else
                                 btn_Excluir.Enabled = False
