@@ -215,7 +215,7 @@ Partial Public Class frm_Orcamentos_Parcelas
                 ' number present at first load. Requery re-runs it on every call so the total
                 ' picks up instalments added or removed since then.
                 .Requery()
-                ed_VlTotal.Text = .Fields("Total").Value
+                If IsDBNull(.Fields("Total").Value) Then ed_VlTotal.Text = 0 Else ed_VlTotal.Text = .Fields("Total").Value
             End With
             ' carrega o Datagrid
             Call Carrega_Dat_Parcelas()
@@ -384,7 +384,7 @@ Partial Public Class frm_Orcamentos_Parcelas
                 ' *************
                 While Not Rst_ParcelaNr.EOF
                     ' Corrige o numero da parcela
-                    ConexaoBd.CnBanco.Execute("Update Parcelas_Orcamento Set Parcela = " & contator & " Where Orcamento_Nr = '" & Replace(ed_Orcamento.Text, "'", "''") & "' and ID = " & Rst_ParcelaNr.Fields("Parcela").Value & "';")
+                    ConexaoBd.CnBanco.Execute("Update Parcelas_Orcamento Set Parcela = " & contator & " Where Orcamento_Nr = '" & Replace(ed_Orcamento.Text, "'", "''") & "' and ID = " & Rst_ParcelaNr.Fields("ID").Value & ";")
                     '
                     contator = contator + 1
                     '
@@ -400,6 +400,7 @@ Partial Public Class frm_Orcamentos_Parcelas
             Rst_ParcelaNr = Nothing
         Catch Ex As Exception
             Call Trata_Erros(Ex.Message & " - " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name)
+            If Rst_ParcelaNr IsNot Nothing AndAlso Rst_ParcelaNr.State = ADODB.ObjectStateEnum.adStateOpen Then Rst_ParcelaNr.Close()
         End Try
     End Sub
 
