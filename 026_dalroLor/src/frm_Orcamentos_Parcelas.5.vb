@@ -124,7 +124,7 @@ Partial Public Class frm_Orcamentos_Parcelas
 			' save prompt.
 			If Me.dgv_Detalhamento.RowCount <= 0 Then Exit Sub
 			If Verifica_Parcelas(Me.ed_FrPagto.Text) Then
-				If frm_Orcamentos.ed_Status.Text <> 2 Then
+				If frm_Chamou_Parcelas <> sc_Orcamentos OrElse frm_Orcamentos.ed_Status.Text <> 2 Then
 					Select Case frm_Chamou_Parcelas
 						Case sc_Orcamentos
 							' A total that differs from the caller's total cancels the close, so
@@ -138,7 +138,7 @@ Partial Public Class frm_Orcamentos_Parcelas
 							End If
 					End Select
 				End If
-				If frm_Orcamentos.ed_Status.Text <> 2 Then
+				If frm_Chamou_Parcelas <> sc_Orcamentos_Balcao OrElse frm_Orcamentos_Balcao.ed_Status.Text <> 2 Then
 					Select Case frm_Chamou_Parcelas
 						Case sc_Orcamentos_Balcao
 							If CDbl(Me.ed_VlTotal.Text) <> frm_Orcamentos_Balcao.ed_VlTotalNF.Text() Then
