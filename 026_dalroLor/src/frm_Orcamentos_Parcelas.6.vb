@@ -45,6 +45,7 @@ Partial Public Class frm_Orcamentos_Parcelas
                                "Where Numero_Fpg = " & ed_FrPagto.Text & ""
                 Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, mRsParcelas, mQT_Parcelas)
                 mQT_Parcelas = String.Empty
+                Try
                 If .RecordCount > 0 Then
                     Vl_PrimParcela = .Fields("Tx_PrimParcela").Value
                     Tx_PrimParcela = .Fields("Tx_Antecipado").Value
@@ -52,7 +53,9 @@ Partial Public Class frm_Orcamentos_Parcelas
                     blnJurosEmbutido = .Fields("CH_JurosEmbutido").Value
                     blnFirstLoop = .Fields("").Value
                 End If
+                Finally
                 .Close()
+                End Try
             End With
             mRsParcelas = Nothing
 
@@ -130,7 +133,7 @@ Partial Public Class frm_Orcamentos_Parcelas
                             'Se os Vencimentos Forem Posteriores deduz a diferença da última
                             If blnPosUm Then
                                 If mRsParceiro.Fields("CH_Base").Value = 2 Then
-                                    If Vl_Orcamento > 0 Then
+                                    If Vl_Orcamento > 0 AndAlso .RecordCount > 1 Then
                                         Vl_Orcamento = Vl_Orcamento - Vl_Diferenca
                                         Vl_Diferenca = Format(Vl_Orcamento / (.RecordCount - 1), "#,##0.00")
                                         Vl_Diferenca = Microsoft.VisualBasic.Left(Vl_Diferenca, InStr(1, Format(Vl_Diferenca, "#,##0.00"), ",") + 2) 'Tratar quando não for dois digitos
@@ -140,7 +143,7 @@ Partial Public Class frm_Orcamentos_Parcelas
                                 End If
                             ElseIf blnJurosEmbutido Then
                                 If mRsParceiro.Fields("CH_Base").Value = 2 Then
-                                    If Vl_Orcamento > 0 Then
+                                    If Vl_Orcamento > 0 AndAlso .RecordCount > 1 Then
                                         Vl_Orcamento = Vl_Orcamento - Vl_Diferenca
                                         If Tx_PrimParcela > 0 Then
                                             Vl_Orcamento = Vl_Orcamento + ((Vl_Orcamento * Tx_PrimParcela) / 100)
