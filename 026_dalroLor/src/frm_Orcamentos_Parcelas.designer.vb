@@ -299,7 +299,7 @@ Partial Class frm_Orcamentos_Parcelas
         Me.btn_Sair.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.btn_Sair.Name = "btn_Sair"
         Me.btn_Sair.Size = New System.Drawing.Size(23, 22)
-        Me.btn_Sair.Text = "&Ajuda"
+        Me.btn_Sair.Text = "Sair"
         '
         'ToolStripSeparator6
         '
