@@ -102,8 +102,8 @@ Partial Public Class frm_Orcamentos_Servicos
                 ed_VlTotal_Moeda.Text = TbOrcamentoServicos.Fields("VL_TOTAL_MOEDA").Value
             End If
 
-            txt_VlDesconto.Text = TbOrcamentoServicos.Fields("VL_DESCONTO").Value
-            txt_PrDesconto.Text = TbOrcamentoServicos.Fields("PR_DESCONTO").Value
+            If IsNumeric(TbOrcamentoServicos.Fields("VL_DESCONTO").Value) Then txt_VlDesconto.Text = TbOrcamentoServicos.Fields("VL_DESCONTO").Value
+            If IsNumeric(TbOrcamentoServicos.Fields("PR_DESCONTO").Value) Then txt_PrDesconto.Text = TbOrcamentoServicos.Fields("PR_DESCONTO").Value
 
             If IsNumeric(TbOrcamentoServicos.Fields("NR_ALTURA_ITEM").Value) Then
                 lbl_NrAltura.Text = TbOrcamentoServicos.Fields("NR_ALTURA_ITEM").Value
@@ -158,6 +158,7 @@ Partial Public Class frm_Orcamentos_Servicos
 
             ' Button state 4 is set both here and on the empty-result path.
             Controla_Botoes(4)
+            Loading_Fim(False)
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
