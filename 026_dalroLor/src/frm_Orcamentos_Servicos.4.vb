@@ -71,59 +71,58 @@ Partial Public Class frm_Orcamentos_Servicos
             End If
 
             ' Only 0 to 7 decimal places are handled, and any other value leaves the text as
-            ' typed. The currency unit price follows the quantity setting, not the unit price
-            ' setting.
+            ' typed. The currency unit price follows the unit price setting.
             Select Case Numero_Casas_Decimais_Quantidade
                 Case Is = 0
                     txt_NrQuantidade.Text = Format(CDbl(txt_NrQuantidade.Text), "#0")
-
-                    txt_VlUnitario_Moeda.Text = Format(CDbl(txt_VlUnitario_Moeda.Text), "#0")
                 Case Is = 1
                     txt_NrQuantidade.Text = Format(CDbl(txt_NrQuantidade.Text), "#,#0.0")
-
-                    txt_VlUnitario_Moeda.Text = Format(CDbl(txt_VlUnitario_Moeda.Text), "#,#0.0")
                 Case Is = 2
                     txt_NrQuantidade.Text = Format(CDbl(txt_NrQuantidade.Text), "#,##0.00")
-
-                    txt_VlUnitario_Moeda.Text = Format(CDbl(txt_VlUnitario_Moeda.Text), "#,##0.00")
                 Case Is = 3
                     txt_NrQuantidade.Text = Format(CDbl(txt_NrQuantidade.Text), "#,###0.000")
-
-                    txt_VlUnitario_Moeda.Text = Format(CDbl(txt_VlUnitario_Moeda.Text), "#,###0.000")
                 Case Is = 4
                     txt_NrQuantidade.Text = Format(CDbl(txt_NrQuantidade.Text), "#,####0.0000")
-
-                    txt_VlUnitario_Moeda.Text = Format(CDbl(txt_VlUnitario_Moeda.Text), "#,####0.0000")
                 Case Is = 5
                     txt_NrQuantidade.Text = Format(CDbl(txt_NrQuantidade.Text), "#,#####0.00000")
-
-                    txt_VlUnitario_Moeda.Text = Format(CDbl(txt_VlUnitario_Moeda.Text), "#,#####0.00000")
                 Case Is = 6
                     txt_NrQuantidade.Text = Format(CDbl(txt_NrQuantidade.Text), "#,######0.000000")
-
-                    txt_VlUnitario_Moeda.Text = Format(CDbl(txt_VlUnitario_Moeda.Text), "#,######0.000000")
                 Case Is = 7
                     txt_NrQuantidade.Text = Format(CDbl(txt_NrQuantidade.Text), "#,#######0.0000000")
-
-                    txt_VlUnitario_Moeda.Text = Format(CDbl(txt_VlUnitario_Moeda.Text), "#,#######0.0000000")
             End Select
             Select Case Numero_Casas_Decimais_Vl_Unitario
                 Case Is = 0
                     txt_VlUnitario.Text = Format(CDbl(txt_VlUnitario.Text), "#0")
+
+                    txt_VlUnitario_Moeda.Text = Format(CDbl(txt_VlUnitario_Moeda.Text), "#0")
                 Case Is = 1
                     txt_VlUnitario.Text = Format(CDbl(txt_VlUnitario.Text), "#,#0.0")
+
+                    txt_VlUnitario_Moeda.Text = Format(CDbl(txt_VlUnitario_Moeda.Text), "#,#0.0")
                 Case Is = 2
                     txt_VlUnitario.Text = Format(CDbl(txt_VlUnitario.Text), "#,##0.00")
+
+                    txt_VlUnitario_Moeda.Text = Format(CDbl(txt_VlUnitario_Moeda.Text), "#,##0.00")
                 Case Is = 3
                     txt_VlUnitario.Text = Format(CDbl(txt_VlUnitario.Text), "#,###0.000")
+
+                    txt_VlUnitario_Moeda.Text = Format(CDbl(txt_VlUnitario_Moeda.Text), "#,###0.000")
                 Case Is = 4
                     txt_VlUnitario.Text = Format(CDbl(txt_VlUnitario.Text), "#,####0.0000")
+
+                    txt_VlUnitario_Moeda.Text = Format(CDbl(txt_VlUnitario_Moeda.Text), "#,####0.0000")
                 Case Is = 5
                     txt_VlUnitario.Text = Format(CDbl(txt_VlUnitario.Text), "#,#####0.00000")
+
+                    txt_VlUnitario_Moeda.Text = Format(CDbl(txt_VlUnitario_Moeda.Text), "#,#####0.00000")
                 Case Is = 6
                     txt_VlUnitario.Text = Format(CDbl(txt_VlUnitario.Text), "#,######0.000000")
+
+                    txt_VlUnitario_Moeda.Text = Format(CDbl(txt_VlUnitario_Moeda.Text), "#,######0.000000")
                 Case Is = 7
                     txt_VlUnitario.Text = Format(CDbl(txt_VlUnitario.Text), "#,#######0.0000000")
+
+                    txt_VlUnitario_Moeda.Text = Format(CDbl(txt_VlUnitario_Moeda.Text), "#,#######0.0000000")
             End Select
 
             ' "Standard" shows a thousands separator and two decimals, whatever the branch
@@ -191,7 +190,7 @@ Partial Public Class frm_Orcamentos_Servicos
                                   CDbl(txt_VlUnitario.Text)
 
                 'Atualiza a Quantidade pelo Metro Quadrado do Produto.
-                lbl_NrMetro_Quadrado_Calculado.Text = CDbl(ed_VlTotal.Text) / CDbl(txt_VlUnitario.Text)
+                lbl_NrMetro_Quadrado_Calculado.Text = If(CDbl(txt_VlUnitario.Text) <> 0, CDbl(ed_VlTotal.Text) / CDbl(txt_VlUnitario.Text), CDbl(txt_NrQuantidade.Text) * CDbl(Nr_Metro_Quadrado))
             Else
                 ed_VlTotal.Text = CDbl(txt_NrQuantidade.Text) * CDbl(txt_VlUnitario.Text)
                 ed_VlTotal.Text = Format(ed_VlTotal.Text, "Standard")
@@ -347,11 +346,11 @@ Partial Public Class frm_Orcamentos_Servicos
                 .ActiveConnection = CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
 
-                ' There is no ORDER BY, so new numbers are assigned in whatever order the rows
-                ' come back.
+                ' Rows are read in item order, so new numbers are assigned in the same order.
                 Sql = "SELECT * " &
                         "FROM DBO.TBL_ORCAMENTOS_SERVICOS " &
-                        "WHERE (CD_ORCAMENTO = " & CLng(ed_Orcamento.Text) & ")"
+                        "WHERE (CD_ORCAMENTO = " & CLng(ed_Orcamento.Text) & ") " &
+                        "ORDER BY CD_ITEM"
 
                 Call Abrir_RecordSet(MethodBase.GetCurrentMethod().Name, Me.Name, 0, Tb_Atualiza, Sql)
 
