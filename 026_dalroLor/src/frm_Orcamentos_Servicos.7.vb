@@ -177,9 +177,10 @@ Partial Public Class frm_Orcamentos_Servicos
             Centra_Pesquisa_Sem_Maximizar(frm_Exclusao_Multipla_Itens)
 
             ' Item codes are renumbered for this quote before the grid reloads, so the grid shows
-            ' the renumbered codes. An empty or non-numeric quote number goes straight into the
-            ' filter text.
-            ReordenarCodigoItens("TBL_ORCAMENTOS_SERVICOS", String.Format("CD_ORCAMENTO = {0}", ed_Orcamento.Text))
+            ' the renumbered codes. An empty or non-numeric quote number skips the renumbering.
+            Dim cdOrcamento As Integer
+            If Integer.TryParse(ed_Orcamento.Text, cdOrcamento) Then _
+                ReordenarCodigoItens("TBL_ORCAMENTOS_SERVICOS", String.Format("CD_ORCAMENTO = {0}", cdOrcamento))
 
             Carrega_Grid_Itens()
         Catch ex As Exception
