@@ -331,6 +331,8 @@ Partial Public Class frm_Orcamentos_Servicos
     '''''''''''''''''''''''''''''''''''''''''''''''''''''
     Private Sub Get_Tabela_Preco()
 
+        Dim TbTemp As ADODB.Recordset = Nothing
+
         Try
 
             If IsNumeric(txt_Servico.Text) = False Then
@@ -355,7 +357,7 @@ Partial Public Class frm_Orcamentos_Servicos
 
             Application.DoEvents()
 
-            Dim TbTemp As ADODB.Recordset = New ADODB.Recordset
+            TbTemp = New ADODB.Recordset
 
             Dim S As String = ""
 
@@ -470,6 +472,16 @@ Partial Public Class frm_Orcamentos_Servicos
         Catch ex As Exception
 
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+
+        Finally
+
+            If TbTemp IsNot Nothing AndAlso TbTemp.State <> ADODB.ObjectStateEnum.adStateClosed Then
+
+                Call TbTemp.Close()
+
+            End If
+
+            TbTemp = Nothing
 
         End Try
 
