@@ -71,7 +71,7 @@ Partial Public Class frm_Ordem_Producao
                 .CursorLocation = CursorLocationEnum.adUseClient
             End With
 
-            Ds_Comando = "SELECT " & Replace(Ds_Regra, ",", ".") & " AS NR_CALCULO FROM DBO.TBL_MATERIAIS_TABELA_CONSUMO_ITENS"
+            Ds_Comando = "SELECT " & Replace(Ds_Regra, ",", ".") & " AS NR_CALCULO"
 
             Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbCalculoConsumoFichaTecnica, Ds_Comando)
             Ds_Comando = String.Empty
