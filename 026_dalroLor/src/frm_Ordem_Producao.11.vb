@@ -137,6 +137,7 @@ Partial Public Class frm_Ordem_Producao
                     .MoveNext()
                 Loop
             End If
+            If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
         End With
 
         'TRATAMENTO ADICIONADO PARA QUE O USUÁRIO VEJA QUE O ESTOQUE ESTÁ SENDO VALIDADO
