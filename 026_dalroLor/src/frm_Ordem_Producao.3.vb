@@ -167,6 +167,8 @@ Partial Public Class frm_Ordem_Producao
                             TbProdutos_Consumo.MoveNext()
                         Loop
                         MsgBox(Ls_Msg, vbExclamation, My.Application.Info.Title)
+                        TbProdutos_Consumo.Close()
+                        Rc_Produtos_Consumo = Nothing
                         Exit Sub
                     End If
                     TbProdutos_Consumo.Close()
@@ -430,7 +432,7 @@ Partial Public Class frm_Ordem_Producao
                         frm_Principal.st_Status.Text = "Aguarde... Atualizando Valor Custo Produção."
                         Application.DoEvents()
                         '
-                        CnBanco.Execute("UPDATE DBO.TBL_ORDEM_PRODUCAO_PRODUTO_PRODUZIDO SET VL_TOTAL_CUSTO_CONSUMO = " & Replace(CDbl(TbSint_Produtos.Fields("VL_CUSTO_TOTAL_QUANTIDADE_APONTADA").Value), ",", ".") & ", VL_UNITARIO_CUSTO_CONSUMO = " & Replace(CDbl(TbSint_Produtos.Fields("VL_CUSTO_TOTAL_QUANTIDADE_APONTADA").Value) / CDbl(TbSint_Produtos.Fields("NR_QUANTIDADE_APONTADA").Value), ",", ".") & " WHERE CD_ENTRADA = " & lbl_Cod.Text & " AND CD_ITEM = " & TbSint_Produtos.Fields("CD_ITEM_PRODUZIDO").Value)
+                        CnBanco.Execute("UPDATE DBO.TBL_ORDEM_PRODUCAO_PRODUTO_PRODUZIDO SET VL_TOTAL_CUSTO_CONSUMO = " & Replace(CDbl(TbSint_Produtos.Fields("VL_CUSTO_TOTAL_QUANTIDADE_APONTADA").Value), ",", ".") & ", VL_UNITARIO_CUSTO_CONSUMO = " & Replace(If(CDbl(TbSint_Produtos.Fields("NR_QUANTIDADE_APONTADA").Value) = 0, 0.0, CDbl(TbSint_Produtos.Fields("VL_CUSTO_TOTAL_QUANTIDADE_APONTADA").Value) / CDbl(TbSint_Produtos.Fields("NR_QUANTIDADE_APONTADA").Value)), ",", ".") & " WHERE CD_ENTRADA = " & lbl_Cod.Text & " AND CD_ITEM = " & TbSint_Produtos.Fields("CD_ITEM_PRODUZIDO").Value)
                         '
                         frm_Principal.st_Status.Text = "Aguarde... Atualizando Valor Custo Unitário Produção."
                         Application.DoEvents()
@@ -479,6 +481,7 @@ Partial Public Class frm_Ordem_Producao
                 Loop
             End If
 
+            tb.Close()
             rs = Nothing
             tb = Nothing
 
