@@ -98,7 +98,7 @@ Partial Public Class frm_Ordem_Producao
                                        "CD_FILIAL, " &
                                        "1, " &
                                        "        CD_CLIENTE, " &
-                                       "NULL      ,'" & Now.Date & "' , " &
+                                       "NULL      ,'" & Now.Date.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "' , " &
                                        "DS_OBS, " &
                                        "GETDATE(),   " &
                                        "GETDATE(),      " &
@@ -135,7 +135,7 @@ Partial Public Class frm_Ordem_Producao
                                        "CD_FILIAL, " &
                                        "1, " &
                                        "        CD_CLIENTE, " &
-                                       "NULL      ,'" & Now.Date & "' , " &
+                                       "NULL      ,'" & Now.Date.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "' , " &
                                        "DS_OBS, " &
                                        "GETDATE(),   " &
                                        "GETDATE(),      " &
@@ -175,7 +175,7 @@ Partial Public Class frm_Ordem_Producao
                                        "CD_FILIAL, " &
                                        "1, " &
                                        "        CD_CLIENTE, " &
-                                       "NULL      ,'" & Now.Date & "' , " &
+                                       "NULL      ,'" & Now.Date.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "' , " &
                                        "DS_OBS, " &
                                        "GETDATE(),   " &
                                        "GETDATE(),      " &
@@ -258,7 +258,7 @@ Partial Public Class frm_Ordem_Producao
                             ' row in the new order. Example: requested 100, produced 60, unit cost
                             ' 2.5 gives a row with requested 40, produced 40 and total cost 100.
                             ' CD_ALMOXARIFADO is carried over only in this path.
-                            CnBanco.Execute(" IF (" & CDbl(Replace(rc_Aux.Fields("NR_QUANTIDADE_SOLICITADA").Value, ",", ".")) & " - " & CDbl(Replace(rc_Aux.Fields("NR_QUANTIDADE_PRODUZIDA").Value, ",", ".")) & ") > 0 " &
+                            CnBanco.Execute(" IF (" & CDbl(rc_Aux.Fields("NR_QUANTIDADE_SOLICITADA").Value).ToString(System.Globalization.CultureInfo.InvariantCulture) & " - " & CDbl(rc_Aux.Fields("NR_QUANTIDADE_PRODUZIDA").Value).ToString(System.Globalization.CultureInfo.InvariantCulture) & ") > 0 " &
                                             "BEGIN " &
                                             " INSERT INTO DBO.TBL_ORDEM_PRODUCAO_PRODUTO_PRODUZIDO " &
                                            "(CD_ENTRADA, " &
