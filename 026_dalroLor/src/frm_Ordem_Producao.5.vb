@@ -323,7 +323,7 @@ Partial Public Class frm_Ordem_Producao
                             Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbItens_OP_Consumo, Sql_Produtos_Consumidos)
                             Sql_Produtos_Consumidos = String.Empty
 
-                            If TbItens_OP_Consumo.RecordCount < 0 Then
+                            If TbItens_OP_Consumo.RecordCount > 0 Then
                                 Do While Not TbItens_OP_Consumo.EOF
                                     frm_Principal.st_Status.Text = "Aguarde... Buscando Custo Médio do Produto - " & TbItens_OP_Consumo.Fields("CD_MATERIAL").Value
                                     Application.DoEvents()
@@ -361,12 +361,12 @@ Partial Public Class frm_Ordem_Producao
                                                                                  "GETDATE(),      " & _
                                                                                  "NR_QUANTIDADE_FT, " & _
                                                                                  "NR_QUANTIDADE_FT * " & Replace(CDbl(Quantidade_Produzir), ",", ".") & ", " & _
-                                                                                 "VL_CUSTO_TOTAL_QUANTIDADE_FT * NR_QUANTIDADE_FT, " & _
+                                                                                 "VL_CUSTO_TOTAL_QUANTIDADE_FT * NR_QUANTIDADE_FT * " & Replace(CDbl(Quantidade_Produzir), ",", ".") & ", " & _
                                                                                   CustoPCP & ", " & _
                                                                                  "VL_CUSTO_TOTAL_QUANTIDADE_FT, " & _
                                                                                  "CD_ITEM_PRODUZIDO, " & _
                                                                                  "DS_OBS " & _
-                                    "FROM DBO.TBL_ORDEM_PRODUCAO_CONSUMO WHERE (CD_ENTRADA = " & lbl_Cod.Text & ") AND (CD_ITEM = " & TbItens_OP_Consumo.Fields("CD_ITEM").Value & ")")
+                                    "FROM DBO.TBL_ORDEM_PRODUCAO_CONSUMO WHERE (CD_ENTRADA = " & lbl_Cod.Text & ") AND (CD_ITEM = " & TbItens_OP_Consumo.Fields("CD_ITEM").Value & ") AND (CD_ITEM_PRODUZIDO = " & Item_Produzido & ")")
 
                                     .MoveNext()
                                 Loop
