@@ -197,6 +197,8 @@ Partial Public Class frm_Ordem_Producao
         ' Finishing is blocked until one is registered.
         If Ln_Valida = "" Or Ln_Valida = Nothing Then
             MessageBox.Show("Não foi encontrada uma Configuração de Ordens de Produção." & vbCrLf & "Cadastre uma configuração antes de finalizar esta ordem!", "Mivorio Empresarial", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        ElseIf Not IsNumeric(ed_Filial.Text) Then
+            MessageBox.Show("Código da Filial é Obrigatório.", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Else
             ' ed_Filial must hold a whole number at this point, because CInt on empty or
             ' non-numeric text raises an exception. The order is finished only when
@@ -355,6 +357,7 @@ Partial Public Class frm_Ordem_Producao
 
             If Tb_Executa_Pesquisa.RecordCount > 0 Then
                 MsgBox("Atenção! Ordem de Serviço já Gerada com essa Ordem de Produção!" & vbCrLf & "Código do Lançamento da Ordem de Serviço: " & Tb_Executa_Pesquisa.Fields("CD_ORDEM").Value, MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                Tb_Executa_Pesquisa.Close()
                 Exit Sub
             End If
             '> Liberar objetos de dados
