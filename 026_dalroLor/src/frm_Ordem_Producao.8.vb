@@ -117,6 +117,7 @@ Partial Public Class frm_Ordem_Producao
 
 
     Private Sub Gera_Markup(ByVal Codigo_Entrada As Long, ByVal Codigo_Item As Long, ByVal Codigo_Produto As Long, ByVal Entidade As String, regraMarkupMinimo As String)
+        Dim _Rst2 As ADODB.Recordset = Nothing
         Try
             Dim vl_Despesas_Custo As Double = 0
             Dim vl_Lucro_Estimado As Double = 0
@@ -157,7 +158,7 @@ Partial Public Class frm_Ordem_Producao
             End With
             _Rst = Nothing
 
-            Dim _Rst2 As New ADODB.Recordset
+            _Rst2 = New ADODB.Recordset
 
             _Rst2.ActiveConnection = CnBanco : _Rst2.CursorLocation = ADODB.CursorLocationEnum.adUseClient
             Dim Rst_Tmp_MarKup As ADODB.Recordset
@@ -266,6 +267,8 @@ Partial Public Class frm_Ordem_Producao
             Try : Call Transacao_Cancelar(Me) : Catch : End Try
             Call Trata_Erros(ex.Message & vbNewLine & _
                              "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name)
+        Finally
+            If _Rst2 IsNot Nothing AndAlso _Rst2.State = 1 Then _Rst2.Close()
         End Try
     End Sub
 
@@ -283,7 +286,7 @@ Partial Public Class frm_Ordem_Producao
             frm_Principal.st_Status.Text = "Aguarde... Verificando se existe Consumo Gerado."
             Application.DoEvents()
 
-            If Not IsNumeric(txt_Codigo.Text) Then Exit Sub
+            If Not IsNumeric(txt_Codigo.Text) Then frm_Principal.st_Status.Text = "Pronto." : Exit Sub
 
             If Busca_Count("TBL_ORDEM_PRODUCAO_CONSUMO", "CD_ENTRADA = " & lbl_Cod.Text) > 0 Then
                 Call Carregar_Estoque_Ordem_Producao_TMP()
