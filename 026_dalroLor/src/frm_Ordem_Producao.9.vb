@@ -129,7 +129,7 @@ Partial Public Class frm_Ordem_Producao
             Cmd_Consumo.CommandType = CommandTypeEnum.adCmdText
             c_Sql_Verifica = "SELECT * FROM DBO.TBL_ORDEM_PRODUCAO_CONSUMO WHERE CD_ENTRADA = ?"
             Cmd_Consumo.CommandText = c_Sql_Verifica
-            Cmd_Consumo.Parameters.Append(Cmd_Consumo.CreateParameter("CD_ENTRADA", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, Math.Max(1, Me.txt_Codigo.Text.Length), Me.txt_Codigo.Text))
+            Cmd_Consumo.Parameters.Append(Cmd_Consumo.CreateParameter("CD_ENTRADA", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, Math.Max(1, Me.lbl_Cod.Text.Length), Me.lbl_Cod.Text))
             RST_CONSUMO.Open(Cmd_Consumo, , CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockReadOnly)
             c_Sql_Verifica = String.Empty
 
@@ -220,7 +220,7 @@ Partial Public Class frm_Ordem_Producao
 
 
                             If Not CBool(Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "X_SERVICO", "TBL_MATERIAIS", " CD_MATERIAL = " & RST_Ficha_Tecnica.Fields("CD_MATERIAL_FICHA_TECNICA").Value, "", "")) Then
-                                Verifica_Estoque_Material_Sem_Natureza(RST_Ficha_Tecnica.Fields("CD_MATERIAL_FICHA_TECNICA").Value, Codigo_Filial, CDbl(RST_Ficha_Tecnica.Fields("NR_QUANTIDADE").Value * c_Qtd_a_Produzir), c_Lote)
+                                Verifica_Estoque_Material_Sem_Natureza(RST_Ficha_Tecnica.Fields("CD_MATERIAL_FICHA_TECNICA").Value, Codigo_Filial, CDbl(c_Qtd_Ficha * c_Qtd_a_Produzir), c_Lote)
                             End If
 
                             frm_Principal.st_Status.Text = "Aguarde... Importando Produto - " & RST_Ficha_Tecnica.Fields("CD_MATERIAL_FICHA_TECNICA").Value
