@@ -127,19 +127,20 @@ Partial Public Class frm_Ordem_Producao_Cascata
     End Sub
 
     Private Sub txt_Codigo_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Codigo.Validating
-        ' Runs before the Try, so a failure here, such as lbl_Cod.Text not converting to an
-        ' integer, leaves the handler without reaching Trata_Erros. It also runs before the cancel
+        ' Runs inside the Try, so a failure here, such as lbl_Cod.Text not converting to an
+        ' integer, is reported through Trata_Erros. It also runs before the cancel
         ' check, so the temporary rows are removed even when focus is leaving for the cancel
         ' button.
-        Dim comando As New ADODB.Command
-        comando.ActiveConnection = cnBanco
-        comando.CommandText = "DELETE FROM  DBO.TMP_ORDEM_PRODUCAO_CASCATA WHERE CD_USUARIO = ? AND CD_ENTRADA = ?"
-        comando.Parameters.Append(comando.CreateParameter("CD_USUARIO", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, , Variaveis.Codigo_Usuario))
-        ' Takes the code of the order already loaded into lbl_Cod, not the one typed in
-        ' txt_Codigo, so it clears the rows of the order being left.
-        comando.Parameters.Append(comando.CreateParameter("CD_ENTRADA", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, , lbl_Cod.Text))
-        comando.Execute()
         Try
+            Dim comando As New ADODB.Command
+            comando.ActiveConnection = cnBanco
+            comando.CommandText = "DELETE FROM  DBO.TMP_ORDEM_PRODUCAO_CASCATA WHERE CD_USUARIO = ? AND CD_ENTRADA = ?"
+            comando.Parameters.Append(comando.CreateParameter("CD_USUARIO", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, , Variaveis.Codigo_Usuario))
+            ' Takes the code of the order already loaded into lbl_Cod, not the one typed in
+            ' txt_Codigo, so it clears the rows of the order being left.
+            comando.Parameters.Append(comando.CreateParameter("CD_ENTRADA", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, , lbl_Cod.Text))
+            comando.Execute()
+
             'Se o Foco Estiver no Botão Cancelar Sai da Rotina.
             If txt_Codigo.Text = txt_DescCampo Then Exit Sub
 
