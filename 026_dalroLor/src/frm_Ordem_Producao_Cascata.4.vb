@@ -12,7 +12,7 @@ Partial Public Class frm_Ordem_Producao_Cascata
     Private Sub dgv_Detalhamento_DoubleClick(sender As Object, e As EventArgs) Handles dgv_Detalhamento.DoubleClick
         ' Only components whose own bill of materials is non-empty are marked "Sim" when the
         ' detail grid is filled, so drilling stops at raw materials.
-        If dgv_Detalhamento.CurrentRow.Cells("FICHA_TECNICA").Value = "Não" Then
+        If dgv_Detalhamento.CurrentRow Is Nothing OrElse dgv_Detalhamento.CurrentRow.Cells("FICHA_TECNICA").Value = "Não" Then
             Exit Sub
         End If
 
@@ -41,6 +41,7 @@ Partial Public Class frm_Ordem_Producao_Cascata
         If Consulta.RecordCount < 1 Then
             ConexaoBd.CnBanco.Execute("INSERT INTO DBO.TMP_ORDEM_PRODUCAO_CASCATA (CD_USUARIO,           CD_ENTRADA,               CD_ITEM,                                                       CD_EMPRESA,             CD_FILIAL,            CD_MATERIAL,                                           CD_MATERIAL_PAI)SELECT                                    " & Variaveis.Codigo_Usuario & ", " & CInt(txt_Codigo.Text) & ", " & CInt(dgv_Detalhamento.CurrentRow.Cells("CD_ITEM").Value) & ", " & Variaveis.Codigo_Empresa & ", " & Variaveis.Codigo_Filial & ", " & CInt(dgv_Detalhamento.CurrentRow.Cells("CD_MATERIAL").Value) & ", " & CInt(codigoProdutoPai))
         End If
+        Consulta.Close()
 
         ' Every value from the clicked detail row is copied before any grid is cleared or
         ' refilled.
@@ -126,7 +127,7 @@ Partial Public Class frm_Ordem_Producao_Cascata
 
         ' When the parent is the top of the order, the order's produced quantity is used; deeper
         ' parents use the bill-of-materials quantity.
-        If codigoPai = ObjetoMaterialPai.CodigoMaterial Then
+        If ObjetoMaterialPai Is Nothing OrElse codigoPai = ObjetoMaterialPai.CodigoMaterial Then
             quantidadeApontada = _quantidadeProduzidaOP
         Else
             quantidadeApontada = ObjetoMaterialPai.NumeroQuantidade
@@ -170,6 +171,7 @@ Partial Public Class frm_Ordem_Producao_Cascata
         Else
             btnVoltar.Visible = False
         End If
+        Consulta.Close()
     End Sub
     Private Sub ConsultaItensDatatable(codigoPoduto As Integer)
         Dim sql As String = ""
@@ -200,6 +202,7 @@ Partial Public Class frm_Ordem_Producao_Cascata
             BuscarProdutoProduzido(txt_Codigo.Text, 0)
             btnVoltar.Visible = False
         End If
+        Consulta.Close()
     End Sub
 
     Private Sub btn_Finalizar_Click(sender As Object, e As EventArgs) Handles btn_Finalizar.Click
