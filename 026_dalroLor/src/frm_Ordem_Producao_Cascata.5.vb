@@ -124,7 +124,7 @@ Partial Public Class frm_Ordem_Producao_Cascata
         If filhoMaterialConsumo.Count > 0 Then
             For Each itemrow In filhoMaterialConsumo
                 quantidadeEstoque = ""
-                quantidadeEstoque = New MaterialRepositorio(RepositorioBaseEmpresarial.ObterInstancia).BuscarQuantidadeDisponivel(itemrow.CodigoMaterial, Variaveis.Codigo_Empresa, Variaveis.Codigo_Filial)
+                quantidadeEstoque = New MaterialRepositorio(RepositorioBaseEmpresarial.ObterInstancia).BuscarQuantidadeDisponivel(itemrow.CodigoMaterialFichaTecnica, Variaveis.Codigo_Empresa, Variaveis.Codigo_Filial)
 
                 ' Compares against the per-unit quantity only. It is not scaled by the quantity
                 ' being produced.
@@ -185,13 +185,11 @@ Partial Public Class frm_Ordem_Producao_Cascata
                         ProgressBar1.Visible = False
                         Me.Enabled = True
                         Exit Sub
-                    Else
-
-                        Call GeraOP()
-
                     End If
 
                 Next
+
+                Call GeraOP()
 
                 lblProgresso.Visible = False
                 ProgressBar1.Visible = False
@@ -221,6 +219,11 @@ Partial Public Class frm_Ordem_Producao_Cascata
             Catch ex As Exception
                 ' The method name is added so the logged error shows where it happened.
                 Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+                If Not Me.IsDisposed Then
+                    lblProgresso.Visible = False
+                    ProgressBar1.Visible = False
+                    Me.Enabled = True
+                End If
 
             End Try
 
@@ -291,7 +294,8 @@ Partial Public Class frm_Ordem_Producao_Cascata
     ''' </summary>
     Private Function VerificarQuantidadeFilho(ByVal codigoSuperior As Integer, ByVal quantidadeProduzida As Decimal)
 
-        ' Sets the shared flag back to True on every call, including recursive ones.
+        ' Sets the shared flag back to True on every call; a recursive call's caller keeps a shortage
+        ' it found before.
         retornoValidacao = True
         Dim filhoMaterialConsumo As New List(Of MateriaisFichaTecnica)
 
@@ -305,7 +309,9 @@ Partial Public Class frm_Ordem_Producao_Cascata
                 listaMateriaisFichaTecnica = _ordemProducaoServico.BuscarMateriasFichaTecnica(itemrow.CodigoMaterialFichaTecnica)
 
                 If listaMateriaisFichaTecnica.Count > 0 Then
+                    Dim retornoAnterior As Boolean = retornoValidacao
                     VerificarQuantidadeFilho(itemrow.CodigoMaterialFichaTecnica, quantidadeProduzida)
+                    If retornoAnterior = False Then retornoValidacao = False
                 End If
 
                 quantidadeEstoque = New MaterialRepositorio(RepositorioBaseEmpresarial.ObterInstancia).BuscarQuantidadeDisponivel(itemrow.CodigoMaterialFichaTecnica, Variaveis.Codigo_Empresa, Variaveis.Codigo_Filial)
