@@ -139,6 +139,7 @@ Partial Public Class frm_Ordem_Producao_Cascata
                     ObjRs.MoveNext()
                 End While
             End If
+            If ObjRs.State = ADODB.ObjectStateEnum.adStateOpen Then ObjRs.Close()
             ObjRs = Nothing
         End If
         frm_Principal.st_Status.Text = "Pronto."
