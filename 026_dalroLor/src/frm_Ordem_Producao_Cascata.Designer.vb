@@ -681,7 +681,8 @@ Partial Class frm_Ordem_Producao_Cascata
         '
         Me.NR_QUANTIDADE_DISPONIVEL.DataPropertyName = "NR_QUANTIDADE_DISPONIVEL"
         DataGridViewCellStyle48.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleRight
-        DataGridViewCellStyle48.NullValue = "N2"
+        DataGridViewCellStyle48.Format = "N2"
+        DataGridViewCellStyle48.NullValue = Nothing
         Me.NR_QUANTIDADE_DISPONIVEL.DefaultCellStyle = DataGridViewCellStyle48
         Me.NR_QUANTIDADE_DISPONIVEL.HeaderText = "Qtd. Estoque"
         Me.NR_QUANTIDADE_DISPONIVEL.Name = "NR_QUANTIDADE_DISPONIVEL"
