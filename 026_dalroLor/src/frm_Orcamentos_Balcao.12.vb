@@ -312,7 +312,7 @@ Partial Public Class frm_Orcamentos_Balcao
 
                 With TbItens
 
-                    If .State = 0 Then
+                    If .State = 0 AndAlso Not IsNumeric(lbl_ID.Text) Then
                         Sql_Produtos = "SELECT CD_ID, CD_ORCAMENTO, CD_LOTE, CD_ALMOXARIFADO," &
                                                                 " DS_DESCONTO_CASCATA, CD_TIPO_EMBALAGEM, CD_USUARIO, CD_USUARIOAT, CD_NOME_PROMOCAO, DT_INICIO_PROMOCAO, DT_FIM_PROMOCAO," &
                                                                 " CD_TABELA_PRECO, CD_ITEM, CD_CME, DS_CME, VL_CUSTO_DIGITADO, AL_ICMS, AL_PIS, AL_COFINS, AL_ICMS_SUBST, AL_MARGEM_SUBST," &
@@ -329,7 +329,7 @@ Partial Public Class frm_Orcamentos_Balcao
                         Sql_Produtos = vbNullString
                     Else
 
-                        .Close()
+                        If .State = 1 Then .Close()
 
                         If Not IsNumeric(lbl_ID.Text) Then
                             Sql_Produtos = "SELECT CD_ID, CD_ORCAMENTO, CD_LOTE, CD_ALMOXARIFADO," &
@@ -458,7 +458,7 @@ Partial Public Class frm_Orcamentos_Balcao
                         End If
                     End If
 
-                    If Trim(lbl_PrDesconto_Cascata.Text) <> "" Then
+                    If Trim(lbl_PrDesconto_Cascata_Item.Text) <> "" Then
                         .Fields("DS_DESCONTO_CASCATA").Value = lbl_PrDesconto_Cascata_Item.Text
                     Else
                         .Fields("DS_DESCONTO_CASCATA").Value = DBNull.Value
