@@ -653,7 +653,7 @@ Partial Public Class frm_Orcamentos_Balcao
 
                 With TbItens
 
-                    If .State = 0 Then
+                    If .State = 0 AndAlso Not IsNumeric(lbl_ID.Text) Then
 
                         Sql_Produtos = "SELECT CD_ORCAMENTO, CD_ID, CD_USUARIO, CD_USUARIOAT, CD_TABELA_PRECO," &
                                         " CD_CME, DS_CME, CD_ITEM, CD_SERVICO, DS_SERVICO, DS_UNIDADE, NR_QUANTIDADE, VL_UNITARIO, VL_TOTAL," &
@@ -670,7 +670,7 @@ Partial Public Class frm_Orcamentos_Balcao
                         Sql_Produtos = vbNullString
                     Else
 
-                        .Close()
+                        If .State = 1 Then .Close()
 
                         If Not IsNumeric(lbl_ID.Text) Then
 
