@@ -323,6 +323,7 @@ Partial Public Class frm_Pedidos
             If Busca_Count("TBL_CONFIGURACOES_PEDIDOS", "CD_EMPRESA = " & Codigo_Empresa & " AND CD_FILIAL = " & Codigo_Filial) <= 0 Then
                 MsgBox("Configuração dos Pedidos não Configurado para a Filial Atual!" & vbCrLf & "Verifique as Configurações [Menu / Faturamento / Pedidos / Configurações].", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                 MyBase.Dispose()
+                Exit Sub
             End If
             Select Case frm_Nome
                 Case "CHAMOU_CADASTRO" 'Verifica se chamou do cadastro

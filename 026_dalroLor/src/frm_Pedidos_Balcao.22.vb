@@ -390,6 +390,7 @@ Partial Public Class frm_Pedidos_Balcao
             If Busca_Count("TBL_CONFIGURACOES_PEDIDOS", "CD_EMPRESA = " & Codigo_Empresa & " AND CD_FILIAL = " & Codigo_Filial) <= 0 Then
                 MsgBox("Configuração dos Pedidos não Configurado para a Filial Atual!" & vbNewLine & "Verifique as Configurações [Menu / Faturamento / Pedidos / Configurações].", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                 Me.Dispose()
+                Exit Sub
             End If
 
             ' When opened from a register screen with a searched code, that order is loaded and

@@ -463,6 +463,7 @@ Partial Public Class frm_Pedidos_Rapido
                        "Verifique as Configurações [Menu / Faturamento / Pedidos / Configurações].", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, My.Application.Info.Title)
 
                 MyBase.Dispose()
+                Exit Sub
             End If
 
             ' When the form is opened from a register screen with a searched code above zero, that
