@@ -270,7 +270,7 @@ Partial Public Class frm_Orcamentos_Balcao
 
             If CdTipoOrcamentoAnterior > 0 Then
 
-                If CdTipoOrcamentoAnterior <> txt_Tipo_Orcamento.Text Then
+                If IsNumeric(txt_Tipo_Orcamento.Text) AndAlso CdTipoOrcamentoAnterior <> CInt(txt_Tipo_Orcamento.Text) Then
                     X_Recalcular_Frete_Tipo_Orcamento = True
                 End If
             End If
