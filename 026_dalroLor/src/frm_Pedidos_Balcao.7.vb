@@ -57,7 +57,7 @@ Partial Public Class frm_Pedidos_Balcao
             Codigo_Pesquisado = 0
             Sql = String.Empty
 
-            If Rst.RecordCount <= 0 Then Exit Sub
+            If Rst.RecordCount <= 0 Then Loading_Fim(False) : frm_Principal.st_Status.Text = "Pronto." : Exit Sub
 
             ' Each numeric column is copied only when IsNumeric passes, so a null column keeps the
             ' control's current text.
@@ -144,7 +144,7 @@ Partial Public Class frm_Pedidos_Balcao
             If Not IsDBNull(Rst.Fields("DS_OBRA").Value) Then lbl_Obra.Text = Rst.Fields("DS_OBRA").Value
             If Not IsDBNull(Rst.Fields("DS_TIPO_PEDIDO").Value) Then lbl_Tipo_Pedido.Text = Rst.Fields("DS_TIPO_PEDIDO").Value
             If Not IsDBNull(Rst.Fields("CD_TABELA_PRECO").Value) Then txt_Tabela_Preco.Text = Rst.Fields("CD_TABELA_PRECO").Value
-            If Not IsDBNull(Rst.Fields("CD_TABELA_PRECO").Value) Then lbl_Tabela_Preco_Cabecalho.Text = Rst.Fields("DS_TABELA_PRECO").Value
+            If Not IsDBNull(Rst.Fields("DS_TABELA_PRECO").Value) Then lbl_Tabela_Preco_Cabecalho.Text = Rst.Fields("DS_TABELA_PRECO").Value
 
             ' The history tab is shown only when the flag is True and hidden in every other case.
             If Rst.Fields("X_EXIBIR_HISTORICO_MOVIMENTACAO").Value = True Then tab_Principal.Visible = True Else tab_Principal.Visible = False

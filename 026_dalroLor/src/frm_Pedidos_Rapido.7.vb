@@ -59,8 +59,7 @@ Partial Public Class frm_Pedidos_Rapido
 
             Comando = ""
 
-            ' When no row matches, every later step is skipped, including the description labels
-            ' and the final status text.
+            ' When no row matches, every later step is skipped, including the description labels.
             If TbPedidos.RecordCount > 0 Then
 
 
@@ -236,7 +235,7 @@ Partial Public Class frm_Pedidos_Rapido
                     Me.txt_Tabela_Preco.Text = TbPedidos.Fields("CD_TABELA_PRECO").Value
                 End If
 
-                If IsDBNull(TbPedidos.Fields("CD_TABELA_PRECO").Value) = False Then
+                If IsDBNull(TbPedidos.Fields("DS_TABELA_PRECO").Value) = False Then
                     Me.lbl_Tabela_Preco_Cabecalho.Text = TbPedidos.Fields("DS_TABELA_PRECO").Value
                 End If
 
@@ -413,6 +412,9 @@ Partial Public Class frm_Pedidos_Rapido
 
             frm_Principal.st_Status.Text = "Pronto."
 
+            Else
+                Call Loading_Fim(False)
+                frm_Principal.st_Status.Text = "Pronto."
             End If
 
         Catch ex As Exception
