@@ -242,10 +242,9 @@ Partial Public Class frm_Ordem_Servico
             Dim X_IRRF As Boolean = False
             Dim X_CSSL As Boolean = False
 
-            ' Aliquota_CSLL is not reset here. Every path below assigns it, unless an error stops
-            ' the method first.
             Aliquota_INSS = 0
             Aliquota_IRRF = 0
+            Aliquota_CSLL = 0
 
             Dim TbGeral_CME As New ADODB.Recordset
 

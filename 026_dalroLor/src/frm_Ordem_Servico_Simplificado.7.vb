@@ -222,10 +222,9 @@ Partial Public Class frm_Ordem_Servico_Simplificado
             Dim X_IRRF As Boolean = False
             Dim X_CSLL As Boolean = False
 
-            ' INSS and IRRF are reset here, but CSLL is assigned only further down. An error
-            ' before that line leaves its previous value in place.
             Aliquota_INSS = 0
             Aliquota_IRRF = 0
+            Aliquota_CSLL = 0
 
             Dim SQL As String
             Dim Rst_CME As New ADODB.Recordset

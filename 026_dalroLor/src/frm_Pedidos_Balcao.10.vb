@@ -20,6 +20,7 @@ Partial Public Class frm_Pedidos_Balcao
 
             Aliquota_INSS = 0
             Aliquota_IRRF = 0
+            Aliquota_CSLL = 0
 
             Dim TbNatureza As New Recordset
             With TbNatureza

@@ -63,6 +63,7 @@ Partial Public Class frm_Pedidos_Rapido
             ' The rates are String fields, so these assignments store the text "0".
             Aliquota_INSS = 0
             Aliquota_IRRF = 0
+            Aliquota_CSLL = 0
 
             Dim R_Alt As New ADODB.Recordset
             Dim Comando As String
