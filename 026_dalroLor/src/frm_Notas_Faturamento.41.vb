@@ -51,6 +51,8 @@ Partial Public Class frm_Notas_Faturamento
                             Pr_Desconto = 0
                             Me.txt_VlDesconto.Text = 0
                             Formata_Campos()
+                            .Close()
+                            frm_Principal.st_Status.Text = "Pronto."
                             Exit Sub
                         End If
                     End If

@@ -297,6 +297,8 @@ Partial Public Class frm_Ordem_Servico_Simplificado
                             txt_PrDesconto.Text = 0
                             txt_VlDesconto.Text = 0
                             Formata_Campos()
+                            .Close()
+                            frm_Principal.st_Status.Text = "Pronto."
                             Exit Sub
                         End If
                     End If

@@ -47,6 +47,8 @@ Partial Public Class frm_Pedidos
                             txt_PrDesconto.Text = 0
                             txt_VlDesconto.Text = 0
                             Formata_Campos()
+                            .Close()
+                            frm_Principal.st_Status.Text = "Pronto."
                             Exit Sub
                         End If
                     End If

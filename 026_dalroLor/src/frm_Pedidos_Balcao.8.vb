@@ -125,6 +125,8 @@ Partial Public Class frm_Pedidos_Balcao
                                 Me.txt_PrDesconto.Text = 0
                                 Me.txt_VlDesconto.Text = 0
                                 Formata_Campos()
+                                .Close()
+                                frm_Principal.st_Status.Text = "Pronto."
                                 ' Leaving here skips the suggested discount and both limit checks.
                                 Exit Sub
                             End If
