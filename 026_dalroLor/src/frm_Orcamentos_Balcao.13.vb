@@ -181,6 +181,7 @@ Partial Public Class frm_Orcamentos_Balcao
                 Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 1, TbItens, Comando)
                 Codigo_Pesquisado = Nothing
                 Comando = String.Empty
+                If rs.State <> 1 Then Loading_Fim(False) : frm_Principal.st_Status.Text = "Pronto." : Exit Sub
 
                 If IsNumeric(rs.Fields("CD_ID").Value) Then lbl_ID.Text = rs.Fields("CD_ID").Value
                 If IsNumeric(rs.Fields("CD_ITEM").Value) Then ed_Item.Text = rs.Fields("CD_ITEM").Value
