@@ -157,6 +157,8 @@ Partial Public Class frm_Orcamentos_Balcao
                 End If
 
                 If Not Get_Produto_Autorizado(txt_Cliente.Text, txt_Produto.Text, txt_Produto, Me) Then
+                    Rst.Close()
+                    Rst = Nothing
                     Call Loading_Fim()
                     Exit Sub
                 End If
@@ -294,7 +296,7 @@ Partial Public Class frm_Orcamentos_Balcao
             PercentualCompraGovernamental = Rst.Fields("NR_PERCENTUAL_COMPRA_GOVERNAMENTAL").Value
 
             ' The checks at the top of this method compare the product code against this value.
-            txt_DescCampo = txt_VlUnitario.Text
+            txt_DescCampo = txt_Produto.Text
 
             Call Provider_Erro(frm_Principal.ErrorProvider, txt_VlUnitario, "", ErrorIconAlignment.MiddleLeft)
             Call Provider_Erro(frm_Principal.ErrorProvider, txt_Produto, "", ErrorIconAlignment.MiddleLeft)
@@ -313,10 +315,10 @@ Partial Public Class frm_Orcamentos_Balcao
                 Call ValidaCalcularValorTotalMetragem()
             End If
 
-            ' A lot is proposed only when lot control is enabled and no lot is typed. Here an
-            ' empty quotation code is not mapped to 0: CInt raises and the outer catch handles it.
+            ' A lot is proposed only when lot control is enabled and no lot is typed. An unsaved
+            ' quotation, with an empty code, is passed as 0.
             If txtLote.Text = "" And txtLote.Enabled Then
-                Dim lote = _loteServico.ObterIndicacaoCodigoLote(txt_Produto.Text, CInt(txt_Codigo.Text))
+                Dim lote = _loteServico.ObterIndicacaoCodigoLote(txt_Produto.Text, If(String.IsNullOrEmpty(txt_Codigo.Text), 0, CInt(txt_Codigo.Text)))
                 txtLote.Text = If(lote > 0, lote, "")
                 txtLote_Validating(sender, New CancelEventArgs)
             End If
