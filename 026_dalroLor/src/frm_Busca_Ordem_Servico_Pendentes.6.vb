@@ -222,11 +222,11 @@ Partial Public Class frm_Busca_Ordem_Servico_Pendentes
 
                                 Lei_Transparencia_Servicos(Me, "", Cod_Lancamento, Cont)
 
-                                Cont += 1
-
                                 frm_Principal.st_Status.Text = "Aguarde... Atualizando Impostos."
                                 Application.DoEvents()
                                 ConexaoBd.CnBanco.Execute("EXEC SP_CALCULA_IMPOSTOS_NOTAS_FATURAMENTO_SERVICOS " & Cod_Lancamento & "" & ", " & Cont & "" & ", " & Cod_Cme & ", " & Rst_Servicos.Fields("CD_MATERIAL").Value)
+
+                                Cont += 1
                                 If X_Reprocessar_IRRF_NF = True Then
                                     Reprocessar_IRRF_Retido(Cod_Lancamento)
                                 End If

@@ -237,12 +237,12 @@ Partial Public Class frm_Ordem_Servico
                                                 "               GETDATE() FROM DBO.TMP_IMPORTAR_LANCAMENTOS WHERE CD_USUARIO = " & Codigo_Usuario &
                                                 " AND CD_ITEM = " & RsServicos.Fields("CD_ITEM").Value & "")
 
-                            nr_item = nr_item + 1
-
                             frm_Principal.st_Status.Text = "Aguarde... Atualizando Impostos."
                             Application.DoEvents()
 
                             CnBanco.Execute("EXEC SP_CALCULA_IMPOSTOS_PEDIDOS_SERVICOS " & Cd_Cabecalho & ", " & nr_item & ", " & Cd_CME & ", " & RsServicos.Fields("CD_MATERIAL").Value)
+
+                            nr_item = nr_item + 1
 
                         End If
                         If IsNumeric(Rs.Fields("CD_IMPORTACAO").Value) Then

@@ -270,15 +270,14 @@ Partial Public Class frm_Ordem_Servico
 
                                 Lei_Transparencia_Servicos(Me, "", Codigo_Lancamento, Qt_Itens)
 
-                                ' This increment happens before the tax procedure below, so
-                                ' the procedure receives the number the next line will get.
-                                ' Moving this line changes that argument.
-                                Qt_Itens += 1
-
                                 frm_Principal.st_Status.Text = "Aguarde... Atualizando Impostos."
                                 Application.DoEvents()
 
+                                ' The tax procedure receives the number of the line just
+                                ' inserted; the counter advances after it.
                                 CnBanco.Execute("EXEC SP_CALCULA_IMPOSTOS_NOTAS_FATURAMENTO_SERVICOS " & Codigo_Lancamento & ", " & Qt_Itens & ", " & Codigo_CME_DUF & ", " & Rst_Ordem_Servico.Fields("CD_MATERIAL").Value)
+
+                                Qt_Itens += 1
 
                                 ' The flag comes from the form's state. When it is set, the
                                 ' withheld IRRF is reprocessed after each service line.

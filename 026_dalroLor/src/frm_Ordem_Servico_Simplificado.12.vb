@@ -186,10 +186,10 @@ Partial Public Class frm_Ordem_Servico_Simplificado
                                                                                         "VL_UNITARIO_MOEDA, " &
                                                                                         "VL_TOTAL_MOEDA " &
                                                           "FROM DBO.TMP_IMPORTAR_LANCAMENTOS WHERE CD_USUARIO = " & Variaveis.Codigo_Usuario & " AND CD_ITEM = " & .Fields("CD_ITEM").Value & "")
-                                Contador_Item = Contador_Item + 1
                                 frm_Principal.st_Status.Text = "Aguarde... Atualizando Impostos."
                                 Application.DoEvents()
                                 ConexaoBd.CnBanco.Execute("EXEC SP_CALCULA_IMPOSTOS_PEDIDOS_SERVICOS " & Registros & ", " & Contador_Item & ", " & Cd_CME_Destino & ", " & .Fields("CD_MATERIAL").Value)
+                                Contador_Item = Contador_Item + 1
                             End If
                             If IsNumeric(Rst_Tab_Origem.Fields("CD_IMPORTACAO").Value) Then
                                 If Cod_Importacao <> Rst_Tab_Origem.Fields("CD_IMPORTACAO").Value.ToString Then

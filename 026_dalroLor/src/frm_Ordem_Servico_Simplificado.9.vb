@@ -295,11 +295,11 @@ Partial Public Class frm_Ordem_Servico_Simplificado
                                 ' so the increment must come after them.
                                 Lei_Transparencia_Servicos(Me, "", Cd_Lancamento, Item)
 
-                                Item += 1
-
                                 frm_Principal.st_Status.Text = "Aguarde... Atualizando Impostos."
                                 Application.DoEvents()
                                 ConexaoBd.CnBanco.Execute("EXEC SP_CALCULA_IMPOSTOS_NOTAS_FATURAMENTO_SERVICOS " & Cd_Lancamento & ", " & Item & ", " & Cd_CME & ", " & .Fields("CD_MATERIAL").Value)
+
+                                Item += 1
 
                                 If X_Reprocessar_IRRF_NF Then
                                     Reprocessar_IRRF_Retido(Cd_Lancamento)

@@ -235,15 +235,14 @@ Partial Public Class frm_Pre_Venda
 
                             Lei_Transparencia_Servicos(Me, "", Codigo_Nota_Fiscal_New, Nr_Item)
 
-                            ' The counter advances before the tax procedure call below, so that
-                            ' call receives the next item number rather than the one just
-                            ' inserted. Moving this line changes what the procedure receives.
-                            Nr_Item = Nr_Item + 1
-
                             frm_Principal.st_Status.Text = "Aguarde... Atualizando Impostos."
                             Application.DoEvents()
 
+                            ' The tax procedure receives the number of the item just inserted;
+                            ' the counter advances after it.
                             ConexaoBd.CnBanco.Execute("EXEC SP_CALCULA_IMPOSTOS_NOTAS_FATURAMENTO_SERVICOS " & Codigo_Nota_Fiscal_New & ", " & Nr_Item & ", " & Cd_CME & ", " & rst_Nota_Tmp.Fields("CD_MATERIAL").Value)
+
+                            Nr_Item = Nr_Item + 1
                         End If
 
                         If IsNumeric(rst_Nota_Marcados.Fields("CD_IMPORTACAO").Value) Then

@@ -266,13 +266,13 @@ Partial Public Class frm_Pre_Venda_Simplificado
 
                                     Call Lei_Transparencia_Servicos(Me, "", Codigo, CStr(seq))
 
-                                    seq = seq + 1
-
                                     frm_Principal.st_Status.Text = "Aguarde... Atualizando Impostos."
                                     Application.DoEvents()
 
                                     CnBanco.Execute("EXEC SP_CALCULA_IMPOSTOS_NOTAS_FATURAMENTO_SERVICOS " & Codigo & ", " & seq &
                                                     ", " & Codigo_CME & ", " & .Fields("CD_MATERIAL").Value)
+
+                                    seq = seq + 1
                                 End If
 
                                 ' Codigo_Importacao_Old starts empty, so the first numeric import
