@@ -39,10 +39,9 @@ Partial Public Class frm_Pedidos
                 ' A client-side cursor makes RecordCount return the real row count, which every ">
                 ' 0" test below relies on.
                 .CursorLocation = CursorLocationEnum.adUseClient
-                ' The order matches either directly by CD_PEDIDO or when its code appears anywhere
-                ' in the CD_PEDIDOS_IMPORTADOS text. LIKE '%12%' matches any value containing
-                ' "12", such as "120" or "312".
-                Sql = String.Format("SELECT CD_LANCAMENTO, NR_DOCUMENTO, CD_PEDIDO FROM DBO.TBL_NOTAS_FATURAMENTO WHERE (CD_PEDIDO = {0} OR (CD_PEDIDOS_IMPORTADOS LIKE '%{1}%'))", lbl_Cod.Text, Trim(lbl_Cod.Text))
+                ' The order matches either directly by CD_PEDIDO or when its code appears as a
+                ' whole number, not next to other digits, in the CD_PEDIDOS_IMPORTADOS text.
+                Sql = String.Format("SELECT CD_LANCAMENTO, NR_DOCUMENTO, CD_PEDIDO FROM DBO.TBL_NOTAS_FATURAMENTO WHERE (CD_PEDIDO = {0} OR (' ' + CD_PEDIDOS_IMPORTADOS + ' ' LIKE '%[^0-9]{1}[^0-9]%'))", lbl_Cod.Text, Trim(lbl_Cod.Text))
                 Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, 0, ADO, Sql)
                 Sql = String.Empty
 

@@ -323,10 +323,10 @@ Partial Public Class frm_Pedidos_Rapido
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
             End With
 
-            ' Besides the direct order link, notes whose CD_PEDIDOS_IMPORTADOS text contains the
-            ' code are matched as well.
+            ' Besides the direct order link, notes whose CD_PEDIDOS_IMPORTADOS text holds the
+            ' code as a whole number, not next to other digits, are matched as well.
             Sql = "SELECT CD_LANCAMENTO, NR_DOCUMENTO, CD_PEDIDO FROM DBO.TBL_NOTAS_FATURAMENTO WHERE (CD_PEDIDO = " & lbl_Cod.Text & ")" &
-                  " OR (CD_PEDIDOS_IMPORTADOS LIKE '%" & lbl_Cod.Text & "%')"
+                  " OR (' ' + CD_PEDIDOS_IMPORTADOS + ' ' LIKE '%[^0-9]" & lbl_Cod.Text & "[^0-9]%')"
 
             Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst, Sql)
 

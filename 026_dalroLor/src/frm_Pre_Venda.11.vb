@@ -79,7 +79,7 @@ Partial Public Class frm_Pre_Venda
                     .ActiveConnection = CnBanco
                     .CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
-                    SQL = "SELECT CD_LANCAMENTO, NR_DOCUMENTO, CD_ORCAMENTO FROM DBO.TBL_NOTAS_FATURAMENTO WHERE (CD_PRE_VENDA = " & lbl_Cod.Text & ") OR (CD_PRE_VENDAS_IMPORTADAS LIKE '%" & lbl_Cod.Text & "%')"
+                    SQL = "SELECT CD_LANCAMENTO, NR_DOCUMENTO, CD_ORCAMENTO FROM DBO.TBL_NOTAS_FATURAMENTO WHERE (CD_PRE_VENDA = " & lbl_Cod.Text & ") OR (' ' + CD_PRE_VENDAS_IMPORTADAS + ' ' LIKE '%[^0-9]" & lbl_Cod.Text & "[^0-9]%')"
                     Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, RS, SQL)
                     SQL = String.Empty
                     If .RecordCount > 0 Then

@@ -150,7 +150,7 @@ Partial Public Class frm_Pre_Venda_Simplificado
                 .CursorLocation = CursorLocationEnum.adUseClient
                 strSQL = "SELECT CD_LANCAMENTO, NR_DOCUMENTO, CD_ORCAMENTO FROM DBO.TBL_NOTAS_FATURAMENTO " & _
                          "WHERE (CD_PRE_VENDA = " & lbl_Cod.Text & ") OR " & _
-                         "(CD_PRE_VENDAS_IMPORTADAS LIKE '%" & lbl_Cod.Text & "%')"
+                         "(' ' + CD_PRE_VENDAS_IMPORTADAS + ' ' LIKE '%[^0-9]" & lbl_Cod.Text & "[^0-9]%')"
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, rec, strSQL)
                 strSQL = String.Empty
                 If .RecordCount > 0 Then
