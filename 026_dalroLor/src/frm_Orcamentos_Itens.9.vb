@@ -63,15 +63,9 @@ Partial Public Class frm_Orcamentos_Itens
                         ed_PrTotal_Media_Margem.Text = CStr(CDbl(Base_Itens.Tables(0).Compute("Sum(PR_MARGEM_CALCULADA)", "")) / dgv_Detalhamento.RowCount)
                     Else
 
-                        ' The edit box holds the total from the previous load, because it is only
-                        ' rewritten further down. It is the tax-inclusive VL_TOTAL sum.
-                        ' Sum(VL_LIQUIDO) is used only when that box is zero; it excludes taxes
-                        ' and has the discount taken off.
-                        If CDbl(ed_TotalVl_Produtos.Text) > 0 Then
-                            vl_liquido_total = ed_TotalVl_Produtos.Text
-                        Else
-                            vl_liquido_total = CDbl(Base_Itens.Tables(0).Compute("Sum(VL_LIQUIDO) ", ""))
-                        End If
+                        ' The net total is Sum(VL_LIQUIDO) of the rows just loaded; it excludes
+                        ' taxes and has the discount taken off.
+                        vl_liquido_total = CDbl(Base_Itens.Tables(0).Compute("Sum(VL_LIQUIDO) ", ""))
 
                         ' Margin on sale: (cost - net) / net * -100, which is the same as (net -
                         ' cost) / net * 100. Example: cost 80 and net 100 give 20.
@@ -88,11 +82,7 @@ Partial Public Class frm_Orcamentos_Itens
 
                 Else
 
-                    If CDbl(ed_TotalVl_Produtos.Text) > 0 Then
-                        vl_liquido_total = ed_TotalVl_Produtos.Text
-                    Else
-                        vl_liquido_total = CDbl(Base_Itens.Tables(0).Compute("Sum(VL_LIQUIDO) ", ""))
-                    End If
+                    vl_liquido_total = CDbl(Base_Itens.Tables(0).Compute("Sum(VL_LIQUIDO) ", ""))
 
                     ' Markup on cost: (cost - net) / cost * -100. Example: cost 80 and net 100
                     ' give 25, and the margin value below gives 20.
@@ -112,8 +102,8 @@ Partial Public Class frm_Orcamentos_Itens
                     If dgv_Detalhamento.Columns.Contains("VL_MARGEM_CALCULADA") Then dgv_Detalhamento.Columns.Remove("VL_MARGEM_CALCULADA")
                 End If
 
-                ' This is written after the margin and profit figures are worked out, so those
-                ' calculations read the previous value of this box. It is the sum of the
+                ' This is written after the margin and profit figures are worked out; those
+                ' calculations do not read this box. It is the sum of the
                 ' tax-inclusive VL_TOTAL alias, not VL_PRODUTO.
                 ed_TotalVl_Produtos.Text = CDbl(Base_Itens.Tables(0).Compute("Sum(VL_TOTAL)", ""))
 
@@ -271,8 +261,8 @@ Partial Public Class frm_Orcamentos_Itens
     End Function
 
     ''' <summary>
-    ''' Renumbers CD_ITEM from 1 in the order the recordset returns the rows; the SELECT has no
-    ''' ORDER BY.
+    ''' Renumbers CD_ITEM from 1 in the order the recordset returns the rows; the SELECT orders
+    ''' them by CD_ITEM.
     ''' </summary>
     Private Sub Atualiza_Item()
         Try
