@@ -4,9 +4,9 @@ Partial Public Class frm_Orcamentos_Itens
 #Region "Leaves"
 
     Private Sub txt_Produto_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Produto.Validating
+        Dim RecProduto As ADODB.Recordset = Nothing
         Try
 
-            Dim RecProduto As ADODB.Recordset
             Dim Sql As String
 
             ' An empty code shows the error but does not set e.Cancel, so focus can still leave
@@ -127,6 +127,8 @@ Partial Public Class frm_Orcamentos_Itens
 
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_Produto, "Produto de uso e consumo, informe outro código.", ErrorIconAlignment.MiddleLeft)
 
+                        .Close()
+
                         Call Loading_Fim(False)
 
                         Exit Sub
@@ -134,6 +136,7 @@ Partial Public Class frm_Orcamentos_Itens
                     End If
 
                     If Not Get_Produto_Autorizado(ed_Cliente.Text, txt_Produto.Text, txt_Produto, Me) Then
+                        .Close()
                         Call Loading_Fim(False)
                         Exit Sub
                     End If
@@ -251,7 +254,7 @@ Partial Public Class frm_Orcamentos_Itens
                         End If
 
                         If Not IsNumeric(txt_Produto.Text) Then
-                            txt_Produto.Text = 0
+                            cod_produto = 0
                         Else
                             cod_produto = txt_Produto.Text
                         End If
@@ -533,6 +536,7 @@ Partial Public Class frm_Orcamentos_Itens
 
             ' Any error closes the loading indicator and is reported with the method name.
             ' e.Cancel is not set here.
+            If RecProduto IsNot Nothing AndAlso RecProduto.State = ADODB.ObjectStateEnum.adStateOpen Then RecProduto.Close()
             Call Loading_Fim(False)
 
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
