@@ -401,8 +401,9 @@ Partial Public Class frm_Orcamentos_Itens
 
                         Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, rs, comando)
                         comando = String.Empty
+                    End If
 
-                        If .RecordCount > 0 Then
+                        If IsNumeric(RESPOSTA) AndAlso .RecordCount > 0 Then
                             If Not X_Somente_Pesquisar Then
                                 lbl_Desconto_especial.Text = .Fields("PR_DESCONTO").Value
                             End If
@@ -422,7 +423,6 @@ Partial Public Class frm_Orcamentos_Itens
                                 End If
                             End If
                         End If
-                    End If
                 End If
 
                 .Close()
