@@ -87,7 +87,8 @@ Partial Public Module Funcoes
                         Sql = "SELECT VL_VENDA, PR_DESCONTO FROM DBO.TBL_ENTIDADES_CONDICOES_ESPECIAIS WHERE (CD_ENTIDADE = " & Cliente & ") AND (CD_FORMA_PAGAMENTO = " & BuscaCodigoFormaPagamento & ") AND (CD_SUBGRUPO = " & Busca_Codigo_SubGrupo & ")"
                         Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, NomeFormulario, 0, MRR, Sql)
                         Sql = String.Empty
-                        If .RecordCount > 0 Then
+                    End If
+                        If IsNumeric(Busca_Codigo_SubGrupo) AndAlso .RecordCount > 0 Then
                             If CDbl(.Fields("VL_VENDA").Value) > 0 Then
                                 VlUnitario = CStr(.Fields("VL_VENDA").Value)
                             End If
@@ -96,8 +97,7 @@ Partial Public Module Funcoes
                         Else
                             If .State = 1 Then .Close()
                             ' This fallback takes rows with neither subgroup nor material, which
-                            ' cover every product for this payment form. It is reached only when
-                            ' the product has a numeric subgroup.
+                            ' cover every product for this payment form, with or without a subgroup.
                             Sql = "SELECT VL_VENDA, PR_DESCONTO FROM DBO.TBL_ENTIDADES_CONDICOES_ESPECIAIS WHERE (CD_ENTIDADE = " & Cliente & ") AND (CD_FORMA_PAGAMENTO = " & BuscaCodigoFormaPagamento & ") AND (CD_SUBGRUPO IS NULL AND CD_MATERIAL IS NULL)"
                             Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, NomeFormulario, 0, MRR, Sql)
                             If .RecordCount > 0 Then
@@ -108,7 +108,6 @@ Partial Public Module Funcoes
                                 VlDesconto = CStr((CDbl(VlUnitario) * CDbl(NrQuantidade) * CDbl(.Fields("PR_DESCONTO").Value)) / 100)
                             End If
                         End If
-                    End If
                 End If
                 .Close()
             End With

@@ -219,7 +219,8 @@ Partial Public Class frm_Notas_Faturamento_Itens
                                                    strSQL)
                         strSQL = String.Empty
 
-                        If .RecordCount > 0 Then
+                    End If
+                        If IsNumeric(t_codigo_subgrupo) AndAlso .RecordCount > 0 Then
 
                             lbl_Desconto_especial.Text = .Fields("PR_DESCONTO").Value
                         Else
@@ -237,7 +238,6 @@ Partial Public Class frm_Notas_Faturamento_Itens
 
                             End If
                         End If
-                    End If
 
                 End If
 
@@ -321,7 +321,8 @@ Partial Public Class frm_Notas_Faturamento_Itens
                         Procedures.Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, 0, Result_Condicao, strSQL)
                         strSQL = String.Empty
 
-                        If .RecordCount > 0 Then
+                    End If
+                        If IsNumeric(t_codigo_subgrupo) AndAlso .RecordCount > 0 Then
                             If CDbl(.Fields("VL_VENDA").Value) > 0 Then
                                 txt_VlUnitario.Text = .Fields("VL_VENDA").Value
                             End If
@@ -345,7 +346,6 @@ Partial Public Class frm_Notas_Faturamento_Itens
                                 lbl_Desconto_especial.Text = .Fields("PR_DESCONTO").Value
                             End If
                         End If
-                    End If
 
                 End If
 

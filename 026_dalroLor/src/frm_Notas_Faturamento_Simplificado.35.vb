@@ -105,7 +105,8 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
 
                             Comando_SQL = String.Empty
 
-                            If .RecordCount > 0 Then
+                        End If
+                            If IsNumeric(cdSubgrupoMaterial) AndAlso .RecordCount > 0 Then
 
                                 If CDbl(.Fields("VL_VENDA").Value) > 0 Then txt_VlUnitario.Text = .Fields("VL_VENDA").Value
                                 txt_PrDesconto.Text = .Fields("PR_DESCONTO").Value
@@ -132,7 +133,6 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
 
                                 End If
                             End If
-                        End If
 
                     End With
 

@@ -531,7 +531,8 @@ Partial Public Class frm_Ordem_Servico_Produtos
                                              ssql)
                         ssql = String.Empty
 
-                        If .RecordCount > 0 Then
+                    End If
+                        If IsNumeric(cdSubGrupo) AndAlso .RecordCount > 0 Then
 
                             lbl_Desconto_especial.Text = .Fields.Item("PR_DESCONTO").Value
 
@@ -554,7 +555,6 @@ Partial Public Class frm_Ordem_Servico_Produtos
 
                             End If
                         End If
-                    End If
                 End If
 
                 ' Each branch ends after an Abrir_RecordSet call, so the recordset is closed here

@@ -70,7 +70,8 @@ Partial Public Class frm_Ordem_Servico_Produtos
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbGeneric, Sql)
                     Sql = String.Empty
 
-                    If TbGeneric.RecordCount > 0 Then
+                End If
+                    If IsNumeric(X_Cod_SubGrupo) AndAlso TbGeneric.RecordCount > 0 Then
                         If CDbl(TbGeneric.Fields("VL_VENDA").Value) > 0 Then
                             txt_VlUnitario.Text = CStr(TbGeneric.Fields("VL_VENDA").Value)
                         End If
@@ -92,7 +93,6 @@ Partial Public Class frm_Ordem_Servico_Produtos
                             lbl_Desconto_especial.Text = CStr(TbGeneric.Fields("PR_DESCONTO").Value)
                         End If
                     End If
-                End If
             End If
 
             TbGeneric.Close()

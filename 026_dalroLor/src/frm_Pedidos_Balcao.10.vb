@@ -343,8 +343,7 @@ Partial Public Class frm_Pedidos_Balcao
 
                     Dim Cd_SubGrupo As String = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "CD_SUBGRUPO", "TBL_MATERIAIS", "CD_MATERIAL = " & txt_Produto.Text, "", "")
 
-                    ' If the product has no numeric subgroup, the general-condition query is
-                    ' skipped as well.
+                    ' Without a numeric subgroup only the general-condition query below runs.
                     If IsNumeric(Cd_SubGrupo) = True Then
 
                         ' The same recordset object is reopened for each level, so it is closed
@@ -355,7 +354,8 @@ Partial Public Class frm_Pedidos_Balcao
                         Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbCondicoes, Sql)
                         Sql = String.Empty
 
-                        If .RecordCount > 0 Then
+                    End If
+                        If IsNumeric(Cd_SubGrupo) AndAlso .RecordCount > 0 Then
 
                             If CDbl(!VL_VENDA) > 0 Then
                                 txt_VlUnitario.Text = !VL_VENDA
@@ -382,8 +382,6 @@ Partial Public Class frm_Pedidos_Balcao
                             End If
 
                         End If
-
-                    End If
 
                 End If
 

@@ -189,7 +189,8 @@ Partial Public Class frm_Pedidos_Itens
                     Procedures.Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, rs, SQL)
                     SQL = String.Empty
 
-                    If rs.RecordCount > 0 Then
+                End If
+                    If IsNumeric(Cod_Sub_Grupo) AndAlso rs.RecordCount > 0 Then
 
                         If CDbl(rs.Fields("VL_VENDA").Value) > 0 Then
                             txt_VlUnitario.Text = rs.Fields("VL_VENDA").Value
@@ -226,8 +227,6 @@ Partial Public Class frm_Pedidos_Itens
                         End If
 
                     End If
-
-                End If
 
             End If
 

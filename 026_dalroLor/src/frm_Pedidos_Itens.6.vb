@@ -109,7 +109,8 @@ Partial Public Class frm_Pedidos_Itens
                     Call Abrir_RecordSet(MethodBase.GetCurrentMethod.Name, Me.Name, 0, Rst_Descontos, _Sql_Descontos)
                     _Sql_Descontos = String.Empty
 
-                    If Rst_Descontos.RecordCount > 0 Then
+                End If
+                    If IsNumeric(_Codigo_Subgrupo) AndAlso Rst_Descontos.RecordCount > 0 Then
                         lbl_Desconto_especial.Text = Rst_Descontos.Fields("PR_DESCONTO").Value
                     Else
 
@@ -131,7 +132,6 @@ Partial Public Class frm_Pedidos_Itens
                         End If
                         '<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<
                     End If
-                End If
                 '<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<
             End If
             '<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<<

@@ -321,8 +321,8 @@ Partial Public Class frm_Pedidos_Rapido
                     frm_Principal.st_Status.Text = "Aguarde... Pesquisando SubGrupo - Condições Especiais."
                     Application.DoEvents()
 
-                    ' When the product has no numeric subgroup, no subgroup or customer-wide
-                    ' search is made.
+                    ' When the product has no numeric subgroup, only the customer-wide search is
+                    ' made.
                     Dim CD_SUBGRUPO As String = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "CD_SUBGRUPO", "TBL_MATERIAIS", "CD_MATERIAL = " & txt_Produto.Text, "", "")
 
                     'Verifica se existe SubGrupo relacionado ao produto
@@ -340,7 +340,8 @@ Partial Public Class frm_Pedidos_Rapido
                                 "WHERE (CD_ENTIDADE = " & txt_Cliente.Text & ") AND (CD_FORMA_PAGAMENTO = " & CD_FORMA_PAGAMENTO & ") AND (CD_SUBGRUPO = " & CD_SUBGRUPO & ")"
                         Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, RsEntidades, SQL) : SQL = String.Empty
 
-                        If .RecordCount > 0 Then
+                    End If
+                        If IsNumeric(CD_SUBGRUPO) AndAlso .RecordCount > 0 Then
 
                             If CDbl(.Fields("VL_VENDA").Value) > 0 Then txt_VlUnitario.Text = .Fields("VL_VENDA").Value
 
@@ -370,7 +371,6 @@ Partial Public Class frm_Pedidos_Rapido
 
                             End If
                         End If
-                    End If
 
                 End If
 
