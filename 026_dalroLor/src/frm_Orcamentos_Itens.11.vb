@@ -145,6 +145,7 @@ Partial Public Class frm_Orcamentos_Itens
             Call Formata_Campos()
 
             frm_Principal.st_Status.Text = "Pronto."
+            st_Status.Text = "Pronto."
 
         Catch ex As Exception
             ' On error the status bar is not reset to "Pronto.", and the fields keep whatever was
