@@ -267,17 +267,17 @@ Partial Public Class frm_Pedidos_Itens
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
                 ' ISNULL turns missing amounts into 0, so the subtraction below does not meet
                 ' DBNull.
-                Vc_Select = "SELECT NR_QUANTIDADE, ISNULL(VL_PIS,0) AS VL_PIS, ISNULL(VL_COFINS,0) AS VL_COFINS, " &
-                    "ISNULL(VL_TOTAL,0) AS VL_PRODUTOS, ISNULL(VL_BASE_ICMS,0) AS VL_BASE_ICMS, " &
-                    "ISNULL(VL_BASE_ICMS_SUBST,0) AS VL_BASE_ICMS_SUBST, ISNULL(VL_ICMS,0) AS VL_ICMS, " &
-                    "ISNULL(VL_IPI,0) AS VL_IPI, ISNULL(VL_ICMS_SUBST,0)  AS VL_ICMS_SUBST, " &
-                    "ISNULL(VL_DESCONTO_ITEM,0) AS VL_DESCONTO FROM DBO.SEL_PEDIDOS_ITENS " &
-                    "WHERE (CD_PEDIDO = " & CLng(ed_Pedido.Text) & ")" & Vc_Filtro_Item
+                Vc_Select = "SELECT SUM(NR_QUANTIDADE) AS NR_QUANTIDADE, SUM(ISNULL(VL_PIS,0)) AS VL_PIS, SUM(ISNULL(VL_COFINS,0)) AS VL_COFINS, " &
+                    "SUM(ISNULL(VL_TOTAL,0)) AS VL_PRODUTOS, SUM(ISNULL(VL_BASE_ICMS,0)) AS VL_BASE_ICMS, " &
+                    "SUM(ISNULL(VL_BASE_ICMS_SUBST,0)) AS VL_BASE_ICMS_SUBST, SUM(ISNULL(VL_ICMS,0)) AS VL_ICMS, " &
+                    "SUM(ISNULL(VL_IPI,0)) AS VL_IPI, SUM(ISNULL(VL_ICMS_SUBST,0))  AS VL_ICMS_SUBST, " &
+                    "SUM(ISNULL(VL_DESCONTO_ITEM,0)) AS VL_DESCONTO FROM DBO.SEL_PEDIDOS_ITENS " &
+                    "WHERE (CD_PEDIDO = " & CLng(ed_Pedido.Text) & ")" & Vc_Filtro_Item & " GROUP BY CD_PEDIDO"
                 .Open(Vc_Select,, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockReadOnly)
                 Vc_Select = String.Empty
 
-                ' Only the first returned row fills the totals. When no rows match, every total
-                ' field keeps its previous value.
+                ' The one grouped row fills the totals. When no rows match, every total field
+                ' keeps its previous value.
                 If .RecordCount > 0 Then
                     ed_TotalQuantidade.Text = .Fields("NR_QUANTIDADE").Value
                     ed_TotalVlBase_ICMS.Text = .Fields("Vl_BASE_ICMS").Value
