@@ -221,9 +221,7 @@ Partial Public Class frm_Pedidos_Itens
     Private Function ObterValorUnitarioSt(Optional cdProduto As Integer = 0) As Decimal
         Dim callObterValorUnitarioStPedido = New ValorUnitarioSt().callObterValorUnitarioStPedido
 
-        callObterValorUnitarioStPedido.Invoke(ed_Pedido.Text, txt_Produto.Text)
-
-        Dim valorUnitarioStPedido As Decimal
+        Dim valorUnitarioStPedido As Decimal = callObterValorUnitarioStPedido.Invoke(ed_Pedido.Text, txt_Produto.Text)
 
         Return valorUnitarioStPedido
     End Function
