@@ -317,7 +317,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
 
                             Dim cd_item_mtr As Integer
                             If Not IsNumeric(Me.txt_Produto.Text) Then
-                                Me.txt_Produto.Text = 0
+                                cd_item_mtr = 0
                             Else
                                 cd_item_mtr = CInt(Me.txt_Produto.Text)
                             End If

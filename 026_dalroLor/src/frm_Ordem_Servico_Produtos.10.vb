@@ -116,7 +116,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
                             End If
 
                             If Not IsNumeric(txt_Produto.Text) Then
-                                txt_Produto.Text = 0
+                                codigoProduto = 0
                             Else
                                 codigoProduto = txt_Produto.Text
                             End If
@@ -203,7 +203,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
                             End If
 
                             If Not IsNumeric(txt_Produto.Text) Then
-                                txt_Produto.Text = 0
+                                codigoProduto = 0
                             Else
                                 codigoProduto = txt_Produto.Text
                             End If

@@ -363,7 +363,7 @@ Partial Public Class frm_Pedidos_Balcao
                         Dim codProduto As Integer
 
                         If Not IsNumeric(txt_Produto.Text) Then
-                            txt_Produto.Text = 0
+                            codProduto = 0
                         Else
                             codProduto = CInt(txt_Produto.Text)
                         End If

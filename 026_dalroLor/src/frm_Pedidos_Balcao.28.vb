@@ -62,7 +62,7 @@ Partial Public Class frm_Pedidos_Balcao
 
                 Dim produto As Integer
                 If Not IsNumeric(txt_Produto.Text) Then
-                    txt_Produto.Text = 0
+                    produto = 0
                 Else
                     produto = CInt(txt_Produto.Text)
                 End If

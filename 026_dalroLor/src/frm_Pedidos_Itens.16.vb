@@ -387,7 +387,7 @@ Partial Public Class frm_Pedidos_Itens
                         End If
 
                         If Not IsNumeric(txt_Produto.Text) Then
-                            txt_Produto.Text = 0
+                            Cd_Material = 0
                         Else
                             Cd_Material = txt_Produto.Text
                         End If

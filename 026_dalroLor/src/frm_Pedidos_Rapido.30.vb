@@ -401,7 +401,7 @@ Partial Public Class frm_Pedidos_Rapido
 
                         Dim X_Pro As Integer
                         If IsNumeric(txt_Produto.Text) = False Then
-                            txt_Produto.Text = 0
+                            X_Pro = 0
                         Else
                             X_Pro = txt_Produto.Text
                         End If
