@@ -283,7 +283,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
 
                     Provider_Erro(frm_Principal.ErrorProvider, txt_Produto, "", ErrorIconAlignment.MiddleLeft)
 
-                    lbl_Estoque.Text = "Vl. Mínimo Venda: " & Format(CDbl(.Fields("VL_MINIMO_VENDA").Value), "#,#### #0.00000")
+                    lbl_Estoque.Text = "Vl. Mínimo Venda: " & If(IsNumeric(.Fields("VL_MINIMO_VENDA").Value), Format(CDbl(.Fields("VL_MINIMO_VENDA").Value), "#,#### #0.00000"), "")
 
                     Dim Rc_Estoque_Produto As New DataSet
 

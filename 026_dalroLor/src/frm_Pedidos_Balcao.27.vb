@@ -209,7 +209,7 @@ Partial Public Class frm_Pedidos_Balcao
 
                     lbl_Produto.Text = lbl_Produto.Text & "  Vl. Venda Dois: " & Format(CDbl(rs_Produto.Fields("VL_VENDA_DOIS").Value), "#,#######0.0000000")
 
-                    lbl_Estoque.Text = "Vl. Mínimo Venda: " & Format(CDbl(rs_Produto.Fields("VL_MINIMO_VENDA").Value), "#,#### #0.00000")
+                    lbl_Estoque.Text = "Vl. Mínimo Venda: " & If(IsNumeric(rs_Produto.Fields("VL_MINIMO_VENDA").Value), Format(CDbl(rs_Produto.Fields("VL_MINIMO_VENDA").Value), "#,#### #0.00000"), "")
 
                     lbl_Unidade.Text = rs_Produto.Fields("DS_ABREVIATURA").Value
 

@@ -506,7 +506,7 @@ Partial Public Class frm_Pedidos_Itens
 
                     ' This resets the label text left from the previous product before the stock
                     ' figures are appended.
-                    lbl_Estoque.Text = "Vl. Mínimo Venda: " & Format(CDbl(.Fields("VL_MINIMO_VENDA").Value), "#,#### #0.00000")
+                    lbl_Estoque.Text = "Vl. Mínimo Venda: " & If(IsNumeric(.Fields("VL_MINIMO_VENDA").Value), Format(CDbl(.Fields("VL_MINIMO_VENDA").Value), "#,#### #0.00000"), "")
 
                     If exibirTextoEstoque Then
                         Dim dsEstoque As New System.Data.DataSet

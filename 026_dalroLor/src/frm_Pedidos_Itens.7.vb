@@ -317,7 +317,7 @@ Partial Public Class frm_Pedidos_Itens
 
             ' This text is kept only when the stock block below is skipped or returns no row.
             ' Otherwise the stock line replaces it.
-            lbl_Estoque.Text = "Vl. Mínimo Venda: " & Format(CDbl(TbOrcamentosItens.Fields("VL_MINIMO_VENDA").Value), "#,#### #0.00000")
+            lbl_Estoque.Text = "Vl. Mínimo Venda: " & If(IsNumeric(TbOrcamentosItens.Fields("VL_MINIMO_VENDA").Value), Format(CDbl(TbOrcamentosItens.Fields("VL_MINIMO_VENDA").Value), "#,#### #0.00000"), "")
 
             If Not IsDBNull(TbOrcamentosItens.Fields("DS_DESCONTO_CASCATA").Value) Then
                 lbl_PrDesconto_Cascata.Text = TbOrcamentosItens.Fields("DS_DESCONTO_CASCATA").Value

@@ -162,7 +162,7 @@ Partial Public Class frm_Pedidos_Troca_Item
 
                 ' This text is replaced below whenever stock data comes back, so the minimum price
                 ' stays visible only when no stock row is found.
-                Me.lbl_Estoque.Text = "Vl. Mínimo Venda: " & Format(CDbl(.Fields("VL_MINIMO_VENDA").Value), "#,#### #0.00000")
+                Me.lbl_Estoque.Text = "Vl. Mínimo Venda: " & If(IsNumeric(.Fields("VL_MINIMO_VENDA").Value), Format(CDbl(.Fields("VL_MINIMO_VENDA").Value), "#,#### #0.00000"), "")
 
                 Dim Ds_Retorno As New Data.DataSet
 
