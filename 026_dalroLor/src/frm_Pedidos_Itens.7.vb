@@ -371,6 +371,7 @@ Partial Public Class frm_Pedidos_Itens
             Call Carrega_Dados_Cabecalho()
             Call Carrega_Totais_Itens()
             Call Controla_Botoes(4)
+            Loading_Fim(False)
             ' Reached only on success. After an error, the status bar keeps the last wait message.
             frm_Principal.st_Status.Text = "Pronto."
 
