@@ -134,6 +134,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
                             MsgBox("PRODUTO DE USO E CONSUMO, NÃO É PERMITIDO O LANÇAMENTO", MsgBoxStyle.Information, My.Application.Info.Title)
 
                             Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Produto, "Produto de uso e consumo, informe outro código.", ErrorIconAlignment.MiddleLeft)
+                            rs_Itens.Close() : rs_Itens = Nothing
                             Loading_Fim(False)
                             Exit Sub
                         End If

@@ -83,11 +83,13 @@ Partial Public Class frm_Pedidos_Itens
                         MsgBox("PRODUTO DE USO E CONSUMO, NÃO É PERMITIDO O LANÇAMENTO", MsgBoxStyle.Information, My.Application.Info.Title)
                         Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Produto, "Produto de uso e consumo, informe outro código.", ErrorIconAlignment.MiddleLeft)
 
+                        rsMaterial.Close()
                         Procedures.Loading_Fim()
                         Exit Sub
                     End If
 
                     If Not Funcoes.Get_Produto_Autorizado(ed_Cliente.Text, txt_Produto.Text, txt_Produto, Me) Then
+                        rsMaterial.Close()
                         Exit Sub
                     End If
 
