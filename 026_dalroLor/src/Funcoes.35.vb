@@ -26,6 +26,7 @@ Partial Public Module Funcoes
     ''' were.
     ''' </summary>
     Public Sub Get_Condicao_Especial(ByVal NomeFormulario As String, ByRef CodigoProduto As String, ByRef CodigoCliente As String, ByRef FormaPagamento As String, ByRef NrQuantidade As String, ByRef VlUnitario As String, ByRef PrDesconto As String, ByRef VlDesconto As String, ByRef st_Status As ToolStripStatusLabel)
+        Dim MRR As ADODB.Recordset = Nothing
         Try
             Dim BuscaCodigoFormaPagamento As String = ""
             ' IsNumeric also accepts decimals. Obter_Codigo_Inteiro then requires a whole number,
@@ -55,7 +56,7 @@ Partial Public Module Funcoes
 
             st_Status.Text = "Aguarde... Condições Especiais Produto."
             Application.DoEvents()
-            Dim MRR As New ADODB.Recordset
+            MRR = New ADODB.Recordset
             With MRR
                 .ActiveConnection = CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
@@ -114,6 +115,7 @@ Partial Public Module Funcoes
             MRR = Nothing
             st_Status.Text = "Pronto."
         Catch ex As Exception
+            If MRR IsNot Nothing AndAlso MRR.State = 1 Then MRR.Close()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, NomeFormulario)
         End Try
     End Sub

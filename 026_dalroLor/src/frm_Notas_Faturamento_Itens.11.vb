@@ -151,6 +151,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
 
     Private Sub Get_lbl_Desconto_Condicao_Especial()
 
+        Dim Result_Condicao As ADODB.Recordset = Nothing
         Try
             If Not IsNumeric(txt_Produto.Text) Then Exit Sub
 
@@ -176,7 +177,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
 
             If Not IsNumeric(id_Desconto) Then Exit Sub
 
-            Dim Result_Condicao As New ADODB.Recordset
+            Result_Condicao = New ADODB.Recordset
             Dim strSQL As String
 
             With Result_Condicao
@@ -250,6 +251,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
 
             st_Status.Text = "Pronto."
         Catch Ex As Exception
+            If Result_Condicao IsNot Nothing AndAlso Result_Condicao.State = 1 Then Result_Condicao.Close()
             Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -456,6 +456,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
     End Sub
 
     Private Sub Get_lbl_Desconto_Condicao_Especial()
+        Dim rst As ADODB.Recordset = Nothing
         Try
 
             If Not IsNumeric(txt_Produto.Text) Then Exit Sub
@@ -484,7 +485,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
             ' label is left untouched.
             If IsNumeric(Cd_Forma_Pagamento_tbl_Entidades_Condicoes_Especiais) = False Then Exit Sub
 
-            Dim rst As New ADODB.Recordset
+            rst = New ADODB.Recordset
             Dim ssql As String
 
             With rst
@@ -569,6 +570,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
             st_Status.Text = "Pronto."
 
         Catch Ex As Exception
+            If rst IsNot Nothing AndAlso rst.State = 1 Then rst.Close()
             Call Trata_Erros(Ex.Message() & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name,
                              Me.Name, Nothing)
         End Try

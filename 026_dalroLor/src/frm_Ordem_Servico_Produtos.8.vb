@@ -4,6 +4,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
     Inherits System.Windows.Forms.Form
 
     Private Sub Get_Condicao_Especial()
+        Dim TbGeneric As ADODB.Recordset = Nothing
         Try
             If Not IsNumeric(txt_Produto.Text) Then Exit Sub
             If Not IsNumeric(ed_Fornecedor.Text) Then Exit Sub
@@ -36,7 +37,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
             st_Status.Text = "Aguarde... Condições Especiais Produto."
             Application.DoEvents()
 
-            Dim TbGeneric As ADODB.Recordset = New ADODB.Recordset
+            TbGeneric = New ADODB.Recordset
             With TbGeneric
                 .ActiveConnection = CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClientBatch
@@ -103,6 +104,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
             st_Status.Text = "Pronto."
 
         Catch ex As Exception
+            If TbGeneric IsNot Nothing AndAlso TbGeneric.State = 1 Then TbGeneric.Close()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

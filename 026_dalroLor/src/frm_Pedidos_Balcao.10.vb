@@ -272,6 +272,7 @@ Partial Public Class frm_Pedidos_Balcao
     ''' applied.
     ''' </summary>
     Private Sub Get_Condicao_Especial()
+        Dim TbCondicoes As Recordset = Nothing
         Try
             ' Product, payment form and client are all concatenated into SQL, so each must be
             ' numeric or nothing is looked up.
@@ -309,7 +310,7 @@ Partial Public Class frm_Pedidos_Balcao
             frm_Principal.st_Status.Text = "Aguarde... Condições Especiais Produto."
             Application.DoEvents()
 
-            Dim TbCondicoes As New Recordset
+            TbCondicoes = New Recordset
             Dim Sql As String
             With TbCondicoes
                 .ActiveConnection = ConexaoBd.CnBanco
@@ -394,6 +395,7 @@ Partial Public Class frm_Pedidos_Balcao
             frm_Principal.st_Status.Text = "Pronto."
 
         Catch ex As System.Exception
+            If TbCondicoes IsNot Nothing AndAlso TbCondicoes.State = 1 Then TbCondicoes.Close()
             Call Trata_Erros(ex.Message & vbNewLine & _
                              "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 

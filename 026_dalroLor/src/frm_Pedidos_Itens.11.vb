@@ -94,6 +94,7 @@ Partial Public Class frm_Pedidos_Itens
     ''' with neither set. The first match wins.
     ''' </summary>
     Private Sub Get_Condicao_Especial()
+        Dim rs As ADODB.Recordset = Nothing
         Try
 
             If Not IsNumeric(txt_Produto.Text) Then
@@ -132,7 +133,7 @@ Partial Public Class frm_Pedidos_Itens
             st_Status.Text = "Aguarde... Condições Especiais Produto."
             Application.DoEvents()
 
-            Dim rs As New ADODB.Recordset
+            rs = New ADODB.Recordset
             Dim SQL As String = ""
 
             With rs
@@ -238,6 +239,7 @@ Partial Public Class frm_Pedidos_Itens
             st_Status.Text = "Pronto."
 
         Catch ex As Exception
+            If rs IsNot Nothing AndAlso rs.State = 1 Then rs.Close()
             Procedures.Trata_Erros(ex.Message & Chr(13) & Chr(10) & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -44,6 +44,7 @@ Partial Public Class frm_Pedidos_Itens
     End Sub
 
     Private Sub Get_lbl_Desconto_Condicao_Especial()
+        Dim Rst_Descontos As ADODB.Recordset = Nothing
         Try
 
             If Not IsNumeric(txt_Produto.Text) Then Exit Sub
@@ -70,7 +71,7 @@ Partial Public Class frm_Pedidos_Itens
 
             If Not IsNumeric(_Ultima_Forma_Pagamento) Then Exit Sub
 
-            Dim Rst_Descontos As New ADODB.Recordset
+            Rst_Descontos = New ADODB.Recordset
             Dim _Sql_Descontos As String = ""
 
             With Rst_Descontos
@@ -144,6 +145,7 @@ Partial Public Class frm_Pedidos_Itens
             st_Status.Text = "Pronto."
 
         Catch ex As Exception
+            If Rst_Descontos IsNot Nothing AndAlso Rst_Descontos.State = 1 Then Rst_Descontos.Close()
             Call Trata_Erros(ex.Message & vbNewLine &
                              "Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try

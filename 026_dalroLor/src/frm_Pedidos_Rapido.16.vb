@@ -243,6 +243,7 @@ Partial Public Class frm_Pedidos_Rapido
     ''' </summary>
     Private Sub Get_Condicao_Especial()
 
+        Dim RsEntidades As Recordset = Nothing
         Try
 
             Dim SQL As String
@@ -294,7 +295,7 @@ Partial Public Class frm_Pedidos_Rapido
             frm_Principal.st_Status.Text = "Aguarde... Condições Especiais Produto."
             Application.DoEvents()
 
-            Dim RsEntidades As New Recordset : With RsEntidades
+            RsEntidades = New Recordset : With RsEntidades
                 .ActiveConnection = CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
 
@@ -384,6 +385,7 @@ Partial Public Class frm_Pedidos_Rapido
             frm_Principal.st_Status.Text = "Pronto."
 
         Catch Ex As Exception
+            If RsEntidades IsNot Nothing AndAlso RsEntidades.State = 1 Then RsEntidades.Close()
             Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
 
