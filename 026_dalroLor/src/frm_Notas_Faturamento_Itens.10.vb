@@ -445,7 +445,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
             ' The text boxes are converted implicitly with the current culture. Unit 10.00,
             ' quantity 3 and 5% give a discount of 1.5; with a zero percentage the previous
             ' discount value stays.
-            If txt_PrDesconto.Text > 0 Then
+            If txt_PrDesconto.Text > 0 And txt_NrQuantidade.Text <> "" Then
                 txt_VlDesconto.Text = txt_VlUnitario.Text * txt_NrQuantidade.Text * (txt_PrDesconto.Text / 100)
             End If
         End If

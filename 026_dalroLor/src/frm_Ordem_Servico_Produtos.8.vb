@@ -186,7 +186,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
                             If CDbl(TbGeneric.Fields("PR_COMISSAO").Value) > 0 Then
                                 txt_PrComissao.Text = CStr(TbGeneric.Fields("PR_COMISSAO").Value)
                             End If
-                            If CDbl(txt_PrDesconto.Text) > 0 Then
+                            If CDbl(txt_PrDesconto.Text) > 0 And txt_NrQuantidade.Text <> "" Then
                                 txt_VlDesconto.Text = CDbl(txt_VlUnitario.Text) * CDbl(txt_NrQuantidade.Text) * (CDbl(txt_PrDesconto.Text) / 100)
                             End If
                         End If
@@ -221,7 +221,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
                                 If CDbl(TbGeneric.Fields("PR_COMISSAO").Value) > 0 Then
                                     txt_PrComissao.Text = CStr(TbGeneric.Fields("PR_COMISSAO").Value)
                                 End If
-                                If CDbl(txt_PrDesconto.Text) > 0 Then
+                                If CDbl(txt_PrDesconto.Text) > 0 And txt_NrQuantidade.Text <> "" Then
                                     txt_VlDesconto.Text = CDbl(txt_VlUnitario.Text) * CDbl(txt_NrQuantidade.Text) * (CDbl(txt_PrDesconto.Text) / 100)
                                 End If
                             End If

@@ -377,7 +377,7 @@ Partial Public Class frm_Pedidos_Itens
 
                         ' The discount value is recomputed only for a positive percentage;
                         ' otherwise the previous value stays. For example, 200 × 3 × 5 / 100 = 30.
-                        If txt_PrDesconto.Text > 0 Then
+                        If txt_PrDesconto.Text > 0 And txt_NrQuantidade.Text <> "" Then
                             txt_VlDesconto.Text = CDbl(txt_VlUnitario.Text) * CDbl(txt_NrQuantidade.Text) * (CDbl(txt_PrDesconto.Text) / 100)
                         End If
 
@@ -417,7 +417,7 @@ Partial Public Class frm_Pedidos_Itens
                                 txt_PrComissao.Text = rs.Fields("PR_COMISSAO").Value
                             End If
 
-                            If txt_PrDesconto.Text > 0 Then
+                            If txt_PrDesconto.Text > 0 And txt_NrQuantidade.Text <> "" Then
                                 txt_VlDesconto.Text = CDbl(txt_VlUnitario.Text) * CDbl(txt_NrQuantidade.Text) * (CDbl(txt_PrDesconto.Text) / 100)
                             End If
 

@@ -299,7 +299,7 @@ Partial Public Class frm_Pre_Venda_Itens
                             Cod_Tabela_Preco_Validar = Cd_Tabela_Preco
                             txt_VlUnitario.Text = Nm_Tabela.Fields("VL_UNITARIO").Value
                             txt_PrDesconto.Text = Nm_Tabela.Fields("PR_DESCONTO").Value
-                            If txt_PrDesconto.Text > 0 Then
+                            If txt_PrDesconto.Text > 0 And txt_NrQuantidade.Text <> "" Then
                                 txt_VlDesconto.Text = txt_VlUnitario.Text * txt_NrQuantidade.Text * (txt_PrDesconto.Text / 100)
                             End If
                         End If
@@ -320,7 +320,7 @@ Partial Public Class frm_Pre_Venda_Itens
                             Cod_Tabela_Preco_Validar = Cd_Tabela_Preco
                             txt_VlUnitario.Text = Nm_Tabela.Fields("VL_UNITARIO").Value
                             txt_PrDesconto.Text = Nm_Tabela.Fields("PR_DESCONTO").Value
-                            If txt_PrDesconto.Text > 0 Then
+                            If txt_PrDesconto.Text > 0 And txt_NrQuantidade.Text <> "" Then
                                 txt_VlDesconto.Text = txt_VlUnitario.Text * txt_NrQuantidade.Text * (txt_PrDesconto.Text / 100)
                             End If
                         End If
