@@ -213,17 +213,17 @@ Partial Public Class frm_Orcamentos_Parcelas
 
                 Query.Fields("nr_parcela").Value = Me.ed_NrParcela.Text
                 Query.Fields("CD_USUARIO").Value = Codigo_Usuario
+                Query.Fields("cd_usuário_inc").Value = Codigo_Usuario
+                Query.Fields("dt_emissao").Value = Busca_DataHora_Servidor(4)
 
             Else 'é uma alteração
 
             End If
 
             Query.Fields("nr_orcamento").Value = Me.ed_Orcamento.Text
-            Query.Fields("cd_usuário_inc").Value = Codigo_Usuario
             Query.Fields("dt_vencimento").Value = Me.txt_DtVencimento.Text
             Query.Fields("nr_parcela").Value = Me.ed_NrParcela.Text
             Query.Fields("vl_parcela").Value = CDbl(Me.txt_VlParcela.Text)
-            Query.Fields("dt_emissao").Value = Busca_DataHora_Servidor(4)
 
             Query.Update()
             Query = Nothing
