@@ -371,6 +371,8 @@ Partial Public Class frm_Orcamentos_Servicos
             Call Trata_Erros(ex.Message & vbCrLf &
                              "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name,
                              Me.Name, Nothing)
+        Finally
+            If Tb_Pesquisa IsNot Nothing AndAlso Tb_Pesquisa.State = ADODB.ObjectStateEnum.adStateOpen Then Tb_Pesquisa.Close()
         End Try
 
     End Sub
