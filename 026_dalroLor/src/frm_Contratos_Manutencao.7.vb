@@ -219,6 +219,7 @@ Partial Public Class frm_Contratos_Manutencao
                                     Provider_Erro(frm_Principal.ErrorProvider, txt_Servico, "Serviço não Autorizado para Entidade Atual!" & vbNewLine & "Verifique os Serviços Autorizados do Cliente!", ErrorIconAlignment.MiddleLeft)
                                     e.Cancel = True
                                     ' On this exit, lbl_Servico keeps its previous text.
+                                    .Close()
                                     Exit Sub
                                 End If
                             End If

@@ -234,6 +234,7 @@ Partial Public Class frm_Pedidos_Servicos
                         If Busca_Count("TBL_ENTIDADES_SERVICOS_AUTORIZADOS", "CD_SERVICO = " & CLng(txt_Servico.Text) & " AND CD_ENTIDADE = " & CLng(frm_Pedidos.txt_Cliente.Text)) = 0 Then
                             Provider_Erro(frm_Principal.ErrorProvider, txt_Servico, "Serviço não Autorizado para Entidade Atual!" & vbNewLine & "Verifique os Serviços Autorizados do Cliente!", ErrorIconAlignment.MiddleLeft)
                             e.Cancel = True
+                            TbServico.Close()
                             Exit Sub
                         End If
 
