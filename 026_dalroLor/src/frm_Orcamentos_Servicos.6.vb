@@ -235,9 +235,9 @@ Partial Public Class frm_Orcamentos_Servicos
         Call ComFocus(Me, txt_PrDesconto, "Percentual de Desconto.", 0)
     End Sub
 
-    Private Sub txt_PrDesconto_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_PrDesconto.KeyDown
-        ' The percentage range and limit are checked only when Enter is pressed. Validating
-        ' recalculates the amount without these checks.
+    Private Sub txt_PrDesconto_KeyDown(sender As Object, e As KeyEventArgs)
+        ' The percentage range and limit are checked by Validating, whichever key leaves the
+        ' field, before it recalculates the amount.
         If e.KeyCode = Keys.Enter Then
 
             Call Formata_Campos()
@@ -293,6 +293,7 @@ Partial Public Class frm_Orcamentos_Servicos
         ' recorded on the quote.
         If Trim(frm_Orcamentos.lbl_UsuarioAutorizou_Credito.Text) <> "" Then
             e.Handled = True
+            Exit Sub
         End If
 
         ' Any keystroke clears the cascade description. A "+" opens the cascade discount window
@@ -318,6 +319,8 @@ Partial Public Class frm_Orcamentos_Servicos
         Provider_Erro(frm_Principal.ErrorProvider, txt_PrDesconto, "", ErrorIconAlignment.MiddleLeft)
 
         Call Formata_Campos()
+
+        Call txt_PrDesconto_KeyDown(sender, New KeyEventArgs(Keys.Enter))
 
         ' The amount is derived from the percentage. For example, 7.5% of a total of 200 gives 200
         ' * (7.5 / 100) = 15.
