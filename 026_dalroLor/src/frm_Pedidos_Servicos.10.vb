@@ -247,7 +247,8 @@ Partial Public Class frm_Pedidos_Servicos
             Variaveis.frm_Nome = Me.Name : Call Centra_Pesquisa_Sem_Maximizar(frm_Exclusao_Multipla_Itens)
             ' After a multiple delete, the item codes of this order are renumbered, and the grid
             ' is then reloaded to show the new numbering.
-            Call ReordenarCodigoItens("TBL_PEDIDOS_SERVICOS", String.Format("CD_PEDIDO = {0}", ed_Pedido.Text))
+            Dim cdPedido As Integer
+            If Integer.TryParse(ed_Pedido.Text, cdPedido) Then Call ReordenarCodigoItens("TBL_PEDIDOS_SERVICOS", String.Format("CD_PEDIDO = {0}", cdPedido))
             Call Carrega_Grid_Itens()
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
