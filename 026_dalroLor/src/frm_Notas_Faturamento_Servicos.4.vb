@@ -274,6 +274,7 @@ Partial Public Class frm_Notas_Faturamento_Servicos
     ''' the header's payment form or portfolio first, then the item with neither.
     ''' </summary>
     Private Sub Get_Tabela_Preco()
+        Dim TbTabelaPrecos As ADODB.Recordset = Nothing
         Try
             ' Exits without changing the unit value when the service, customer or payment form is
             ' not numeric.
@@ -284,7 +285,7 @@ Partial Public Class frm_Notas_Faturamento_Servicos
             st_Status.Text = "Aguarde... Pesquisando Tabela de Preço do Cliente."
             Application.DoEvents()
 
-            Dim TbTabelaPrecos As New ADODB.Recordset
+            TbTabelaPrecos = New ADODB.Recordset
             Dim StrBusca As String = ""
             Dim CodigoTabela As Long
 
@@ -386,6 +387,7 @@ Partial Public Class frm_Notas_Faturamento_Servicos
             st_Status.Text = "Pronto."
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            If TbTabelaPrecos IsNot Nothing AndAlso TbTabelaPrecos.State = ADODB.ObjectStateEnum.adStateOpen Then TbTabelaPrecos.Close()
         End Try
     End Sub
 

@@ -232,13 +232,14 @@ Partial Public Class frm_Pedidos_Servicos
     ''' </summary>
     Private Sub Get_Tabela_Preco()
 
+        Dim tbPesquisa As Recordset = Nothing
         Try
             If IsNumeric(txt_Servico.Text) = False Then Exit Sub
 
             Me.st_Status.Text = "Aguarde... Pesquisando Tabela de Preço do Cliente."
             System.Windows.Forms.Application.DoEvents()
 
-            Dim tbPesquisa As New Recordset
+            tbPesquisa = New Recordset
             Dim Sql As String = ""
             Dim tempwhere As String = String.Empty
 
@@ -350,6 +351,7 @@ Partial Public Class frm_Pedidos_Servicos
 
         Catch excecao As Exception
             Call Trata_Erros($"{excecao.Message}{ControlChars.CrLf}Natureza do Evento: {System.Reflection.MethodBase.GetCurrentMethod().Name}", Me.Name, Nothing)
+            If tbPesquisa IsNot Nothing AndAlso tbPesquisa.State = ADODB.ObjectStateEnum.adStateOpen Then tbPesquisa.Close()
         End Try
 
     End Sub
