@@ -308,7 +308,7 @@ Partial Public Class frm_Ordem_Servico_Produtos_Servicos
                 .ActiveConnection = CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
-                Comando = "SELECT * FROM DBO.TBL_ORDEM_SERVICO_ITENS_SERVICO WHERE (CD_ORDEM = " & CLng(ed_Ordem.Text) & ")"
+                Comando = "SELECT * FROM DBO.TBL_ORDEM_SERVICO_ITENS_SERVICO WHERE (CD_ORDEM = " & CLng(ed_Ordem.Text) & ") ORDER BY CD_ITEM"
                 Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, CmdRefresh, Comando)
 
                 Comando = String.Empty
@@ -319,8 +319,8 @@ Partial Public Class frm_Ordem_Servico_Produtos_Servicos
                     .MoveFirst()
 
                     ' Old numbers are read from the client-side snapshot opened above, so the
-                    ' UPDATEs do not change what this loop walks. New numbers run 1..n in the
-                    ' order the rows come back, which no ORDER BY fixes.
+                    ' UPDATEs do not change what this loop walks. New numbers run 1..n in item
+                    ' order.
                     Do Until .EOF
                         ' Each row is matched by its old CD_ITEM within the order. The renumbering
                         ' covers all service items of the order, across every linked product.
