@@ -60,7 +60,7 @@ Partial Public Module Funcoes
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
-                Sql = "SELECT " & Replace(Ds_Regra, ",", ".") & " AS NR_CALCULO " & "FROM DBO.TBL_MATERIAIS_TABELA_CONSUMO_ITENS"
+                Sql = "SELECT " & Replace(Ds_Regra, ",", ".") & " AS NR_CALCULO"
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, "", 0, rAux1, Sql)
                 Sql = String.Empty
 

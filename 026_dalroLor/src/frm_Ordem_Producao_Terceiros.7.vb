@@ -299,8 +299,7 @@ Partial Public Class frm_Ordem_Producao_Terceiros
                 .CursorLocation = CursorLocationEnum.adUseClient
             End With
 
-            SQL = "SELECT " & Replace(Ds_Regra, ",", ".") & " AS NR_CALCULO " &
-                "FROM DBO.TBL_MATERIAIS_TABELA_CONSUMO_ITENS"
+            SQL = "SELECT " & Replace(Ds_Regra, ",", ".") & " AS NR_CALCULO"
 
             Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod().Name,
                             Me.Name,

@@ -1368,7 +1368,7 @@ Public Class frm_Ordem_Producao_Terceiros_Produto_Produzido
 
                 If .State = 1 Then .Close()
 
-                Comando_SQL = "SELECT " & Replace(Ds_Regra, ",", ".") & " AS NR_CALCULO FROM DBO.TBL_MATERIAIS_TABELA_CONSUMO_ITENS "
+                Comando_SQL = "SELECT " & Replace(Ds_Regra, ",", ".") & " AS NR_CALCULO"
 
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Name, 0, RsComandos_SQL, Comando_SQL)
                 Comando_SQL = String.Empty

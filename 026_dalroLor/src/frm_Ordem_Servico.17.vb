@@ -97,7 +97,7 @@ Partial Public Class frm_Ordem_Servico
 
             End With
 
-            Psql_Script = "SELECT " & Replace(Ds_Regra, ",", ".") & " AS NR_CALCULO FROM DBO.TBL_MATERIAIS_TABELA_CONSUMO_ITENS"
+            Psql_Script = "SELECT " & Replace(Ds_Regra, ",", ".") & " AS NR_CALCULO"
 
             Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rg_Tabela, Psql_Script)
 

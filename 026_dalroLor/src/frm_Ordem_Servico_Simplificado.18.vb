@@ -97,8 +97,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
-                sCmd = "SELECT " & Replace(Ds_Regra, ",", ".") & " AS NR_CALCULO " &
-                       "  FROM DBO.TBL_MATERIAIS_TABELA_CONSUMO_ITENS"
+                sCmd = "SELECT " & Replace(Ds_Regra, ",", ".") & " AS NR_CALCULO"
 
                 Call Procedures.Abrir_RecordSet(MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbDetTabelaConsumoFichaTecnica, sCmd)
                 sCmd = String.Empty

@@ -61,8 +61,7 @@ Partial Public Class frm_Pedidos_Rapido
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
 
-                Sql = "SELECT " & Replace(Ds_Regra, ",", ".") & " AS NR_CALCULO" _
-                    & " FROM DBO.TBL_MATERIAIS_TABELA_CONSUMO_ITENS"
+                Sql = "SELECT " & Replace(Ds_Regra, ",", ".") & " AS NR_CALCULO"
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rec_Consulta_1, Sql) : Sql = String.Empty
 
                 If .RecordCount > 0 Then
