@@ -518,8 +518,10 @@ Partial Public Class frm_Ordem_Producao
                 End If
 
 
-                ' Every save writes status 1, whatever ed_Status shows.
-                .Fields("CD_STATUS").Value = 1
+                ' New orders are saved with status 1. An existing order keeps its stored status.
+                If IsNumeric(lbl_Cod.Text) = False Then
+                    .Fields("CD_STATUS").Value = 1
+                End If
 
                 .Fields("DS_OBS").Value = txt_OBS.Text
                 'Data Atualização Status.
