@@ -290,19 +290,16 @@ Public Class frm_Ordem_Producao_Configuracoes
                 Exit Sub
             End If
 
-            ' Only new records are checked against an existing row for the same company and
+            ' Every save is checked against another existing row for the same company and
             ' branch. At most one configuration per pair is expected.
-            If Not IsNumeric(lbl_Cod.Text) Then
+            frm_Principal.st_Status.Text = "Aguarde... Verificando se já Existe Configuração para a Filial."
+            Application.DoEvents()
 
-                frm_Principal.st_Status.Text = "Aguarde... Verificando se já Existe Configuração para a Filial."
-                Application.DoEvents()
+            If Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "CD_FILIAL", "TBL_CONFIGURACOES_ORDEM_PRODUCAO",
+               "CD_EMPRESA = " & txt_Empresa.Text & " AND CD_FILIAL = " & txt_Filial.Text & " AND CD_CONFIGURACAO <> " & Val(lbl_Cod.Text), "", "") <> "" Then
 
-                If Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "CD_FILIAL", "TBL_CONFIGURACOES_ORDEM_PRODUCAO",
-                   "CD_EMPRESA = " & txt_Empresa.Text & " AND CD_FILIAL = " & txt_Filial.Text, "", "") <> "" Then
-
-                    MsgBox("Já Existe uma Configuração de Pedidos para a Filial Atual.", MsgBoxStyle.Critical, My.Application.Info.Title)
-                    Exit Sub
-                End If
+                MsgBox("Já Existe uma Configuração de Pedidos para a Filial Atual.", MsgBoxStyle.Critical, My.Application.Info.Title)
+                Exit Sub
             End If
 
             frm_Principal.st_Status.Text = "Aguarde... Iniciando Gravação."
@@ -890,9 +887,9 @@ Public Class frm_Ordem_Producao_Configuracoes
                     .CursorLocation = ADODB.CursorLocationEnum.adUseClient
                 End With
 
-                ' The branch lookup uses the session's Codigo_Empresa, not the company typed in
-                ' txt_Empresa.
-                Comando_SQL = "SELECT DS_FILIAL FROM DBO.TBL_EMPRESAS_FILIAIS WHERE CD_FILIAL = " & txt_Filial.Text & " AND CD_EMPRESA = " & Codigo_Empresa
+                ' The branch lookup uses the company typed in txt_Empresa, or the session's
+                ' Codigo_Empresa when none is typed.
+                Comando_SQL = "SELECT DS_FILIAL FROM DBO.TBL_EMPRESAS_FILIAIS WHERE CD_FILIAL = " & txt_Filial.Text & " AND CD_EMPRESA = " & IIf(IsNumeric(txt_Empresa.Text), txt_Empresa.Text, Codigo_Empresa)
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbFiliais, Comando_SQL)
                 Comando_SQL = String.Empty
 
