@@ -419,9 +419,9 @@ Partial Public Class frm_Compras_Configuracoes
 
                 Dim SQL As String
 
-                ' The branch is checked against the session's Codigo_Empresa, not the code typed
-                ' in txt_Empresa. Changing the company field does not change which branches pass.
-                SQL = "SELECT DS_FILIAL FROM DBO.TBL_EMPRESAS_FILIAIS WHERE CD_FILIAL = " & txt_Filial.Text & " AND CD_EMPRESA = " & Codigo_Empresa
+                ' The branch is checked against the company typed in txt_Empresa, or the session's
+                ' Codigo_Empresa when none is typed.
+                SQL = "SELECT DS_FILIAL FROM DBO.TBL_EMPRESAS_FILIAIS WHERE CD_FILIAL = " & txt_Filial.Text & " AND CD_EMPRESA = " & IIf(IsNumeric(txt_Empresa.Text), txt_Empresa.Text, Codigo_Empresa)
                 Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Tb_Empresa_Filial, SQL)
                 SQL = String.Empty
 

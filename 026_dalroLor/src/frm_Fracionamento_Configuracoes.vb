@@ -938,9 +938,9 @@ Public Class frm_Fracionamento_Configuracoes
                     .ActiveConnection = ConexaoBd.CnBanco
                     .CursorLocation = 3
 
-                    ' The branch is looked up under the session's Codigo_Empresa, not the value
-                    ' typed in txt_Empresa.
-                    Dim Ln As String = "SELECT DS_FILIAL FROM DBO.TBL_EMPRESAS_FILIAIS WHERE CD_FILIAL = " & txt_Filial.Text & " AND CD_EMPRESA = " & Codigo_Empresa
+                    ' The branch is looked up under the company typed in txt_Empresa, or the
+                    ' session's Codigo_Empresa when none is typed.
+                    Dim Ln As String = "SELECT DS_FILIAL FROM DBO.TBL_EMPRESAS_FILIAIS WHERE CD_FILIAL = " & txt_Filial.Text & " AND CD_EMPRESA = " & IIf(IsNumeric(txt_Empresa.Text), txt_Empresa.Text, Codigo_Empresa)
 
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, Rst_Tabela, Ln)
 

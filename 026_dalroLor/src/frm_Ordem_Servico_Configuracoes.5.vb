@@ -303,10 +303,9 @@ Partial Public Class frm_Ordem_Servico_Configuracoes
                     .ActiveConnection = CnBanco
                     .CursorLocation = CursorLocationEnum.adUseClient
 
-                    ' The branch is looked up only under the session company, Codigo_Empresa, not
-                    ' the code typed in txt_Empresa. A branch code that exists only under another
-                    ' company is rejected here.
-                    Tabela = "SELECT DS_FILIAL FROM DBO.TBL_EMPRESAS_FILIAIS WHERE CD_FILIAL = " & txt_Filial.Text & " AND CD_EMPRESA = " & Codigo_Empresa
+                    ' The branch is looked up under the company typed in txt_Empresa, or the
+                    ' session company, Codigo_Empresa, when none is typed.
+                    Tabela = "SELECT DS_FILIAL FROM DBO.TBL_EMPRESAS_FILIAIS WHERE CD_FILIAL = " & txt_Filial.Text & " AND CD_EMPRESA = " & IIf(IsNumeric(txt_Empresa.Text), txt_Empresa.Text, Codigo_Empresa)
 
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing, RD, Tabela)
 

@@ -222,11 +222,10 @@ Partial Public Class frm_Requisicao_Configuracoes
                     .CursorLocation = CursorLocationEnum.adUseClient
                 End With
 
-                ' The branch must belong to the session company Codigo_Empresa, not to the code
-                ' typed in txt_Empresa. Example: with Codigo_Empresa = 1, branch 5 is accepted
-                ' only if a row has CD_FILIAL = 5 and CD_EMPRESA = 1.
+                ' The branch must belong to the company typed in txt_Empresa, or to the session
+                ' company Codigo_Empresa when none is typed.
                 Sql = "SELECT DS_FILIAL FROM DBO.TBL_EMPRESAS_FILIAIS WHERE CD_FILIAL = " & txt_Filial.Text &
-                    " AND CD_EMPRESA = " & Codigo_Empresa
+                    " AND CD_EMPRESA = " & IIf(IsNumeric(txt_Empresa.Text), txt_Empresa.Text, Codigo_Empresa)
                 Abrir_RecordSet(MethodInfo.GetCurrentMethod().Name, Me.Name, 0, Tabela, Sql)
                 Sql = String.Empty
 
