@@ -208,8 +208,9 @@ Partial Public Class frm_Orcamentos_Balcao
 
                     Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, Tb, Sql)
                     Sql = String.Empty
+                End If
 
-                    If Tb.RecordCount > 0 Then
+                    If IsNumeric(Cd_Sub_Grupo) AndAlso Tb.RecordCount > 0 Then
 
                         If X_Somente_Pesquisar Then
 
@@ -262,7 +263,6 @@ Partial Public Class frm_Orcamentos_Balcao
                             Me.Vl_Unitario_Condicao_Especial = Tb.Fields("VL_VENDA").Value
                         End If
                     End If
-                End If
             End If
 
             ' This is reached with the last recordset opened still open, including when the
