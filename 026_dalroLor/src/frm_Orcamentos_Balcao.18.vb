@@ -281,7 +281,7 @@ Partial Public Class frm_Orcamentos_Balcao
                 Dim Cd_Carteira_Minimo As Long
                 If Not autorizaValorInferiorMinimoCarteira AndAlso Long.TryParse(txt_Carteira.Text, Cd_Carteira_Minimo) Then
                     Dim Vl_Minimo_Or = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "VL_MINIMO_ORCAMENTOS", "TBL_FINANCEIRO_CARTEIRA", "CD_CARTEIRA = " & Cd_Carteira_Minimo.ToString(), "", "")
-                    If Vl_Minimo_Or > 0 Then
+                    If IsNumeric(Vl_Minimo_Or) AndAlso Vl_Minimo_Or > 0 Then
                         If CDbl(ed_VlProdutos.Text) < Vl_Minimo_Or Then
                             ' Declining the release, or a release that is not authorized, cancels
                             ' the close.
