@@ -305,6 +305,8 @@ Partial Public Class frm_Orcamentos_Balcao
                                 End If
                             Else
                                 Percentual_Reducao = Validar_Reducao(Me, RS1.Fields("CD_MATERIAL").Value, Percentual_Reducao)
+                                Percentual_MVA = 0
+                                Al_ICMS_SUBST = 0
                             End If
                             If Not IsNumeric(CD_CME) Then
                                 MsgBox("Natureza do Estoque do Produto: " & RS2.Fields("DS_MATERIAL").Value & " não está Configurado no Cadastro de Produtos!" & vbNewLine & _
