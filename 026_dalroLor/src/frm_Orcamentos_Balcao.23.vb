@@ -257,6 +257,10 @@ Partial Public Class frm_Orcamentos_Balcao
                                     If Not IsNumeric(CD_CME) Then
                                         MsgBox("Natureza do Estoque do Serviço: " & RS2.Fields("DS_MATERIAL").Value & " não está Configurado no Cadastro de Serviços!" & vbNewLine & _
                                                "Favor Verificar Configurações.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                                        Executar_Consulta("DELETE FROM DBO.TBL_PEDIDOS_ITENS_NUMEROS_SERIE WHERE CD_PEDIDO = ?", Codigo_Pedido)
+                                        Executar_Consulta("DELETE FROM DBO.TBL_PEDIDOS_ITENS WHERE CD_PEDIDO = ?", Codigo_Pedido)
+                                        Executar_Consulta("DELETE FROM DBO.TBL_PEDIDOS_SERVICOS WHERE CD_PEDIDO = ?", Codigo_Pedido)
+                                        Executar_Consulta("DELETE FROM DBO.TBL_PEDIDOS WHERE CD_PEDIDO = ?", Codigo_Pedido)
                                         RS2.Close()
                                         RS1 = Nothing
                                         '-----------------------------------------------------------------
@@ -311,6 +315,10 @@ Partial Public Class frm_Orcamentos_Balcao
                             If Not IsNumeric(CD_CME) Then
                                 MsgBox("Natureza do Estoque do Produto: " & RS2.Fields("DS_MATERIAL").Value & " não está Configurado no Cadastro de Produtos!" & vbNewLine & _
                                        "Favor Verificar Configurações [Menu / Estoque / Cadastros / Produtos].", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                                Executar_Consulta("DELETE FROM DBO.TBL_PEDIDOS_ITENS_NUMEROS_SERIE WHERE CD_PEDIDO = ?", Codigo_Pedido)
+                                Executar_Consulta("DELETE FROM DBO.TBL_PEDIDOS_ITENS WHERE CD_PEDIDO = ?", Codigo_Pedido)
+                                Executar_Consulta("DELETE FROM DBO.TBL_PEDIDOS_SERVICOS WHERE CD_PEDIDO = ?", Codigo_Pedido)
+                                Executar_Consulta("DELETE FROM DBO.TBL_PEDIDOS WHERE CD_PEDIDO = ?", Codigo_Pedido)
                                 RS2.Close()
                                 RS1 = Nothing
                                 '-----------------------------------------------------------------
