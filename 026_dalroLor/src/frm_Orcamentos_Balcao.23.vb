@@ -372,8 +372,10 @@ Partial Public Class frm_Orcamentos_Balcao
                                     '-----------------------------------------------------------------
                                     '-----ATUALIZA O STATUS DO LANÇAMENTO IMPORTADO PARA PEDIDO PARA PEDIDO GERADO
                                     '-----------------------------------------------------------------
-                                    CnBanco.Execute("UPDATE DBO.TBL_ORCAMENTOS SET CD_STATUS = 2 WHERE CD_ORCAMENTO =  " & Importacao_Anterior)
-                                    GravarMD5(String.Format("CD_ORCAMENTO = {0}", Importacao_Anterior), "TBL_ORCAMENTOS", "")
+                                    If X_Finalizar_Orcamento_Gerar_Pedido = True Then
+                                        CnBanco.Execute("UPDATE DBO.TBL_ORCAMENTOS SET CD_STATUS = 2 WHERE CD_ORCAMENTO =  " & Importacao_Anterior)
+                                        GravarMD5(String.Format("CD_ORCAMENTO = {0}", Importacao_Anterior), "TBL_ORCAMENTOS", "")
+                                    End If
                                     If CDbl(txt_VlDesconto.Text) > 0 Then
                                         frm_Principal.st_Status.Text = "Atualizando Valor do Desconto."
                                         Application.DoEvents()
