@@ -326,6 +326,7 @@ Partial Public Class frm_Ordem_Servico
             Tabela = String.Empty
 
             Busca_UF_Cliente = RsUF.Fields("DS_UF").Value
+            RsUF.Close()
         Catch ex As Exception
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Busca_UF_Cliente = ""
@@ -345,6 +346,7 @@ Partial Public Class frm_Ordem_Servico
             Tabela = String.Empty
 
             Busca_UF_Filial = RsUF.Fields("DS_UF").Value
+            RsUF.Close()
         Catch ex As Exception
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Busca_UF_Filial = ""
@@ -364,6 +366,7 @@ Partial Public Class frm_Ordem_Servico
             Tabela = String.Empty
 
             Busca_UF_Cliente_Pedidos = RsUF.Fields("DS_UF").Value
+            RsUF.Close()
         Catch ex As Exception
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Busca_UF_Cliente_Pedidos = ""
@@ -383,6 +386,7 @@ Partial Public Class frm_Ordem_Servico
             Tabela = String.Empty
 
             Busca_UF_Filial_Pedidos = RsUF.Fields("DS_UF").Value
+            RsUF.Close()
         Catch ex As Exception
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Busca_UF_Filial_Pedidos = ""

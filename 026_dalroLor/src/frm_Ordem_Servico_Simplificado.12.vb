@@ -293,7 +293,8 @@ Partial Public Class frm_Ordem_Servico_Simplificado
                 vSql = "SELECT DS_UF FROM DBO.SEL_PESQUISA_UF_CLIENTE_NOTA_FATURAMENTO WHERE (CD_LANCAMENTO = " & Cd_Lancamento & ")"
                 Procedures.Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rst_Pesquisa, vSql)
                 vSql = String.Empty
-                Return .Fields("DS_UF").Value
+                Busca_UF_Cliente = .Fields("DS_UF").Value
+                .Close()
             End With
         Catch ex As Exception
             Procedures.Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
@@ -311,7 +312,8 @@ Partial Public Class frm_Ordem_Servico_Simplificado
                 vSql = "SELECT DS_UF FROM DBO.SEL_PESQUISA_UF_FILIAL_NOTA_FATURAMENTO WHERE (CD_LANCAMENTO = " & Cd_Lancamento & ")"
                 Procedures.Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rst_Pesquisa, vSql)
                 vSql = String.Empty
-                Return .Fields("DS_UF").Value
+                Busca_UF_Filial = .Fields("DS_UF").Value
+                .Close()
             End With
         Catch ex As Exception
             Procedures.Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)

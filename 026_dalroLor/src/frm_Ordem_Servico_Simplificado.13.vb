@@ -26,6 +26,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
             ' An empty result or a NULL DS_UF makes this read throw, so the caller gets "" after
             ' the error is reported.
             Busca_UF_Cliente_Pedidos = Rst_Pesquisa.Fields("DS_UF").Value
+            Rst_Pesquisa.Close()
 
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
@@ -56,6 +57,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
             ' An empty result or a NULL DS_UF makes this read throw, so the caller gets "" after
             ' the error is reported.
             Busca_UF_Filial_Pedidos = Rst_Pesquisa.Fields("DS_UF").Value
+            Rst_Pesquisa.Close()
 
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
