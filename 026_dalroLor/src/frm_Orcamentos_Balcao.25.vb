@@ -496,6 +496,9 @@ Partial Public Class frm_Orcamentos_Balcao
                                        MsgBoxStyle.Exclamation, My.Application.Info.Title)
                                 TbAuxiliar2.Close()
                                 TbItens = Nothing
+                                Executar_Consulta("DELETE FROM DBO.TBL_NOTAS_FATURAMENTO_ITENS WHERE CD_LANCAMENTO = ?", CLng(Cod_Lancamento_Venda_Gerada))
+                                Executar_Consulta("DELETE FROM DBO.TBL_NOTAS_FATURAMENTO_SERVICOS WHERE CD_LANCAMENTO = ?", CLng(Cod_Lancamento_Venda_Gerada))
+                                Executar_Consulta("DELETE FROM DBO.TBL_NOTAS_FATURAMENTO WHERE CD_LANCAMENTO = ?", CLng(Cod_Lancamento_Venda_Gerada))
                                 Exit Sub
                             End If
                         End If
@@ -545,6 +548,9 @@ Partial Public Class frm_Orcamentos_Balcao
                                            MsgBoxStyle.Exclamation, My.Application.Info.Title)
                                     TbAuxiliar2.Close()
                                     TbItens = Nothing
+                                    Executar_Consulta("DELETE FROM DBO.TBL_NOTAS_FATURAMENTO_ITENS WHERE CD_LANCAMENTO = ?", CLng(Cod_Lancamento_Venda_Gerada))
+                                    Executar_Consulta("DELETE FROM DBO.TBL_NOTAS_FATURAMENTO_SERVICOS WHERE CD_LANCAMENTO = ?", CLng(Cod_Lancamento_Venda_Gerada))
+                                    Executar_Consulta("DELETE FROM DBO.TBL_NOTAS_FATURAMENTO WHERE CD_LANCAMENTO = ?", CLng(Cod_Lancamento_Venda_Gerada))
                                     Exit Sub
                                 End If
                             End If
