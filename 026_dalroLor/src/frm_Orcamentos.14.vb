@@ -431,11 +431,11 @@ Partial Public Class frm_Orcamentos
                     .ActiveConnection = CnBanco
                     .CursorLocation = CursorLocationEnum.adUseClient
 
-                    ' The form code is used here as a service order number, to mark every quote
-                    ' linked to it with status 2.
+                    ' The form code is the quote number. When the quote is linked to a service
+                    ' order, it is marked with status 2.
                     Sql = "SELECT CD_ORDEM_SERVICO, CD_ORCAMENTO" _
                                 & " FROM DBO.TBL_ORCAMENTOS" _
-                                & " WHERE (CD_ORDEM_SERVICO = " & lbl_Cod.Text & ")"
+                                & " WHERE (CD_ORCAMENTO = " & lbl_Cod.Text & ")"
                     Abrir_RecordSet(MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst_Impo, Sql)
                     Sql = String.Empty
 
@@ -456,12 +456,12 @@ Partial Public Class frm_Orcamentos
                     If .State = 1 Then .Close()
                     Sql = "SELECT CD_ORDEM, CD_ORCAMENTO" _
                               & " FROM DBO.TBL_ORDEM_SERVICO" _
-                              & " WHERE (CD_ORDEM = " & lbl_Cod.Text & ")"
+                              & " WHERE (CD_ORCAMENTO = " & lbl_Cod.Text & ")"
                     Abrir_RecordSet(MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst_Impo, Sql)
                     Sql = String.Empty
 
                     If .RecordCount > 0 Then
-                        ' Only the first row of this lookup by CD_ORDEM is read.
+                        ' Only the first row of this lookup by CD_ORCAMENTO is read.
                         If IsNumeric(Rst_Impo.Fields("CD_ORCAMENTO").Value) Then
                             frm_Principal.st_Status.Text = "Aguarde... Atualizando Status do Orçamento [" & Rst_Impo.Fields("CD_ORCAMENTO").Value & "] Vinculado."
                             Application.DoEvents()
