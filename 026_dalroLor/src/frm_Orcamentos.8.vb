@@ -123,7 +123,7 @@ Partial Public Class frm_Orcamentos
                 If Not IsDBNull(TbOrcamentos.Fields("DS_EMAIL").Value) Then txt_Email.Text = TbOrcamentos.Fields("DS_EMAIL").Value
 
                 If Not IsDBNull(TbOrcamentos.Fields("CD_TABELA_PRECO").Value) Then txt_Tabela_Preco.Text = TbOrcamentos.Fields("CD_TABELA_PRECO").Value
-                If Not IsDBNull(TbOrcamentos.Fields("CD_TABELA_PRECO").Value) Then lbl_Tabela_Preco.Text = TbOrcamentos.Fields("DS_TABELA_PRECO").Value
+                If Not IsDBNull(TbOrcamentos.Fields("DS_TABELA_PRECO").Value) Then lbl_Tabela_Preco.Text = TbOrcamentos.Fields("DS_TABELA_PRECO").Value
                 If Not IsDBNull(TbOrcamentos.Fields("DS_DESCONTO_CASCATA").Value) Then lbl_PrDesconto_Cascata.Text = TbOrcamentos.Fields("DS_DESCONTO_CASCATA").Value
 
                 ' The text is left empty when the stored code is not numeric, and the
