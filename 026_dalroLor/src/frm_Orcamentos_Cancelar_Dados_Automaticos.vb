@@ -1601,14 +1601,14 @@ Public Class frm_Orcamentos_Cancelar_Dados_Automaticos
                     With Rs_Pesquisa_2_1
                         .ActiveConnection = ConexaoBd.CnBanco
                         .CursorLocation = CursorLocationEnum.adUseClient
-                        ' Only the first payment returned is used for the dependent deletes. The
-                        ' second delete then removes every payment of that installment, whatever
-                        ' its item.
+                        ' Each payment returned is used for the dependent deletes. The second
+                        ' delete then removes every payment of that installment, whatever its item.
                         Sql = "SELECT CD_LANCAMENTO, NR_PARCELA, CD_ITEM FROM DBO.TBL_FINANCEIRO_TITULOS_ARECEBER_BAIXAS WHERE (CD_LANCAMENTO = " & Rs_Pesquisa_2.Fields("CD_LANCAMENTO").Value & ")"
                         Call Procedures.Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, , Rs_Pesquisa_2_1, Sql)
                         Sql = String.Empty
 
                         If .RecordCount > 0 Then
+                          Do While Not .EOF
 
                             ' Rows that point to the payment are removed before the payment
                             ' itself: credit limit, client advance and the cost split of origin
@@ -1637,6 +1637,8 @@ Public Class frm_Orcamentos_Cancelar_Dados_Automaticos
                                                     Rs_Pesquisa_2.Fields("CD_LANCAMENTO").Value & ") AND (NR_PARCELA = " &
                                                     Rs_Pesquisa_2_1.Fields("NR_PARCELA").Value & ")")
 
+                            .MoveNext()
+                          Loop
                         End If
 
                         Rs_Pesquisa_2_1.Close()
