@@ -49,6 +49,7 @@ Partial Public Class frm_Orcamentos_Gerar_Dados_Automaticos
                 Sql = String.Empty
 
                 If .RecordCount > 0 Then
+                  Do While Not .EOF
                     frm_Principal.st_Status.Text = "Aguarde... Verificando Baixa Títulos a Receber."
                     Application.DoEvents()
 
@@ -95,6 +96,8 @@ Partial Public Class frm_Orcamentos_Gerar_Dados_Automaticos
 
                     rsBaixa.Close()
                     rsBaixa = Nothing
+                    .MoveNext()
+                  Loop
                 End If
 
                 frm_Principal.st_Status.Text = "Aguarde... Buscando Código GNRE."
