@@ -275,11 +275,10 @@ Partial Public Class frm_Orcamentos_Gerar_Dados_Automaticos
 
                                     If Not X_Gerar_Outras Then
                                         ' The amount in the document's currency is the installment
-                                        ' divided by the rate: 500.00 at 5.0 gives 100.00. And
-                                        ' does not short-circuit, so Vl_Cotacao must convert to a
-                                        ' number even when Cod_Moeda is not numeric. NR_PARCELA
+                                        ' divided by the rate: 500.00 at 5.0 gives 100.00. The rate
+                                        ' is converted only when Cod_Moeda is numeric. NR_PARCELA
                                         ' takes the CD_ITEM of the interval.
-                                        If IsNumeric(Cod_Moeda) And CDbl(Vl_Cotacao) > 0.0# Then
+                                        If IsNumeric(Cod_Moeda) AndAlso CDbl(Vl_Cotacao) > 0.0# Then
                                             CnBanco.Execute("INSERT INTO " & Ds_Tabela_Parcela_Gerar_NF & " (" & Ds_Campo_Gerar_NF & ", " &
                                                             "    CD_USUARIO, " &
                                                             "            CD_USUARIOAT, " &
@@ -328,7 +327,7 @@ Partial Public Class frm_Orcamentos_Gerar_Dados_Automaticos
                                     End If
                                 Else
                                     If Not X_Gerar_Outras Then
-                                        If IsNumeric(Cod_Moeda) And CDbl(Vl_Cotacao) > 0.0# Then
+                                        If IsNumeric(Cod_Moeda) AndAlso CDbl(Vl_Cotacao) > 0.0# Then
                                             CnBanco.Execute("INSERT INTO " & Ds_Tabela_Parcela_Gerar_NF & " (" & Ds_Campo_Gerar_NF & ", " &
                                                             "    CD_USUARIO, " &
                                                             "            CD_USUARIOAT, " &
