@@ -83,10 +83,8 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
                     Application.DoEvents()
 
                     If X_Gerar_Outras = False Then
-                        ' `And` does not short-circuit, so CDbl(Vl_Cotacao) runs even when
-                        ' Cod_Moeda is not numeric. An empty or non-numeric rate throws and the
-                        ' method returns False.
-                        If IsNumeric(Cod_Moeda) And CDbl(Vl_Cotacao) > 0 Then
+                        ' CDbl(Vl_Cotacao) runs only when Cod_Moeda is numeric.
+                        If IsNumeric(Cod_Moeda) AndAlso CDbl(Vl_Cotacao) > 0 Then
                             ' VL_TITULO example: VL_TOTAL 1000, 5% deducted and
                             ' VL_ADMINISTRADORA_TEF 20 give 930. The rate is converted to text in
                             ' the current culture, so a comma decimal separator is replaced, e.g.
@@ -173,7 +171,7 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
                 If .RecordCount > 0 Then
                     Do While Not .EOF
                         If X_Gerar_Outras = False Then
-                            If IsNumeric(Cod_Moeda) And CDbl(Vl_Cotacao) > 0 Then
+                            If IsNumeric(Cod_Moeda) AndAlso CDbl(Vl_Cotacao) > 0 Then
                                 ' VL_PARCELA_MOEDA example: 500 at a rate of 5.25 gives about
                                 ' 95.24. The same rate test as the header decides whether this
                                 ' column is filled. The due date is formatted as yyyy-MM-dd so the
