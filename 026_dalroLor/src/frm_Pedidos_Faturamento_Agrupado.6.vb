@@ -234,6 +234,8 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
                         ' The remainder is rounded to cents so that floating-point residue does
                         ' not leak into the adjustment.
                         Resto_Divisao = CDbl(Format(CDbl(Vl_Total_NF) - (CDbl(Vl_Prc_Parcela) * .RecordCount), "0.00"))
+                        'SOMAR VALOR ADICIONAL FIXO EM CADA PARCELA
+                        If CDbl(X_Gerar_Adicional_Parcelas) > 0 Then Vl_Prc_Parcela = Vl_Prc_Parcela + CDbl(X_Gerar_Adicional_Parcelas)
                     End If
 
                     ' The payment form has at least one interval row here. Without one, no
