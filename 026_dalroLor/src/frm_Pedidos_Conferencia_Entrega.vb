@@ -703,7 +703,7 @@ Public Class frm_Pedidos_Conferencia_Entrega
             frm_Principal.st_Status.Text = "Aguarde... Atualizando Dados."
             System.Windows.Forms.Application.DoEvents()
 
-            ConexaoBd.CnBanco.Execute("UPDATE DBO.TMP_PEDIDOS_ITENS_CONTROLE_ENTREGA SET X_GERAR = 1")
+            ConexaoBd.CnBanco.Execute("UPDATE DBO.TMP_PEDIDOS_ITENS_CONTROLE_ENTREGA SET X_GERAR = 1 WHERE CD_USUARIO = " & Codigo_Usuario)
 
             Call Carrega_Grid()
 
@@ -721,7 +721,7 @@ Public Class frm_Pedidos_Conferencia_Entrega
             frm_Principal.st_Status.Text = "Aguarde... Atualizando Dados."
             System.Windows.Forms.Application.DoEvents()
 
-            ConexaoBd.CnBanco.Execute("UPDATE DBO.TMP_PEDIDOS_ITENS_CONTROLE_ENTREGA SET X_GERAR = 0")
+            ConexaoBd.CnBanco.Execute("UPDATE DBO.TMP_PEDIDOS_ITENS_CONTROLE_ENTREGA SET X_GERAR = 0 WHERE CD_USUARIO = " & Codigo_Usuario)
 
             Call Carrega_Grid()
 
@@ -1160,6 +1160,7 @@ Public Class frm_Pedidos_Conferencia_Entrega
             Dim qt_Itens As String = ""
 
             Dim objReader As StreamReader = System.IO.File.OpenText(Ds_Arquivo)
+          Try
             Dim txt_Arquivo As String = objReader.ReadLine()
 
             Dim ev As New System.ComponentModel.CancelEventArgs
@@ -1192,7 +1193,9 @@ Public Class frm_Pedidos_Conferencia_Entrega
                 txt_Arquivo = objReader.ReadLine()
             Loop
 
+          Finally
             objReader.Close()
+          End Try
 
             If tv_Inconsistencias.Nodes.Count <= 0 Then
                 pn_Inconsistencias.Visible = False
