@@ -673,9 +673,8 @@ Partial Public Class frm_Notas_Faturamento_Configuracoes
                     ' on it.
                     .CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
-                    ' The branch is looked up under the current Codigo_Empresa, not the code typed
-                    ' in txt_Empresa.
-                    Comando = "SELECT DS_FILIAL FROM DBO.TBL_EMPRESAS_FILIAIS WHERE CD_FILIAL = " & codigoFilial & " AND CD_EMPRESA = " & Codigo_Empresa
+                    ' The branch is looked up under the company code typed in txt_Empresa.
+                    Comando = "SELECT DS_FILIAL FROM DBO.TBL_EMPRESAS_FILIAIS WHERE CD_FILIAL = " & codigoFilial & " AND CD_EMPRESA = " & Val(txt_Empresa.Text)
 
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbRecordset, Comando)
 

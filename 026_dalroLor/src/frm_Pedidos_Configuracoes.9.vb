@@ -39,12 +39,12 @@ Partial Public Class frm_Pedidos_Configuracoes
                     ' recordset is opened.
                     .CursorLocation = CursorLocationEnum.adUseClient
 
-                    ' The branch must belong to the current company. The same CD_FILIAL under
-                    ' another CD_EMPRESA is rejected.
+                    ' The branch must belong to the company typed in txt_Empresa. The same
+                    ' CD_FILIAL under another CD_EMPRESA is rejected.
                     Sql = "SELECT DS_FILIAL " & _
                                "FROM DBO.TBL_EMPRESAS_FILIAIS " & _
                                   "WHERE CD_FILIAL = " & txt_Filial.Text & " " & _
-                                     "AND CD_EMPRESA = " & Codigo_Empresa
+                                     "AND CD_EMPRESA = " & Val(txt_Empresa.Text)
 
                     ' The method name and form name go along with the query to Abrir_RecordSet.
                     Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, rs, Sql)
