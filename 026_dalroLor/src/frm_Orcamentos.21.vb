@@ -386,6 +386,7 @@ Partial Public Class frm_Orcamentos
                     Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Name, 0, tbPrazoEntrega, strSQL)
                     strSQL = String.Empty
 
+                    Try
                     If .RecordCount = 0 Then
                         Provider_Erro(frm_Principal.ErrorProvider, txt_PrEntrega, "Nenhum Prazo de Entrega com este Código.", ErrorIconAlignment.MiddleLeft)
                         ' As with the salesperson, only an unknown delivery-term code cancels
@@ -400,7 +401,9 @@ Partial Public Class frm_Orcamentos
                         txt_DtEntrega.Text = Format(CDate(txt_DtEmissao.Text).AddDays(.Fields("NR_DIAS").Value), "dd/MM/yyyy")
                         Provider_Erro(frm_Principal.ErrorProvider, txt_PrEntrega, "", ErrorIconAlignment.MiddleLeft)
                     End If
+                    Finally
                     .Close()
+                    End Try
                     tbPrazoEntrega = Nothing
                 End With
             Else
