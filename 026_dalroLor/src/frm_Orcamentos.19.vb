@@ -497,6 +497,7 @@ Partial Public Class frm_Orcamentos
             If txt_FrPagto.Text = Variaveis.txt_DescCampo Then Exit Sub
 
             ValidarRegrasFormaPagamento()
+            If txt_FrPagto.Text = Variaveis.txt_DescCampo Then Exit Sub
 
             ExcluirPagamentos()
 

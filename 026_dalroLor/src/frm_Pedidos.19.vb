@@ -408,6 +408,7 @@ Partial Public Class frm_Pedidos
             End If
 
             ValidarRegrasFormaPagamento()
+            If txt_FrPagto.Text = Variaveis.txt_DescCampo Then Exit Sub
 
             ' Every accepted change of payment method deletes all payments already recorded for
             ' this order.

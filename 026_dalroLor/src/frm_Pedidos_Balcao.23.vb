@@ -432,6 +432,7 @@ Partial Public Class frm_Pedidos_Balcao
             If txt_FrPagto.Text = Variaveis.txt_DescCampo Then Exit Sub
 
             ValidarRegrasFormaPagamento()
+            If txt_FrPagto.Text = Variaveis.txt_DescCampo Then Exit Sub
 
             ExcluirPagamentos()
 
