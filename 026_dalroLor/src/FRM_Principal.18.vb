@@ -38,7 +38,7 @@ Partial Public Class frm_Principal
             ' full screen in the Else branch.
             If IsNumeric(Nr_Empresa) Then
                 ' The string is compared to numeric cases, so "0" and "00" both match Case 0. A
-                ' numeric value other than 0 or 1 matches no case and opens no screen.
+                ' numeric value other than 0 or 1 opens the full screen, as Case 0 does.
                 Select Case Nr_Empresa
                     Case 0
                         ' frm_Chamou is set to the name of the screen being opened in every branch
@@ -50,6 +50,10 @@ Partial Public Class frm_Principal
                         frm_Ordem_Servico_Simplificado.txt_Codigo.Focus()
                         frm_Chamou = "frm_Ordem_Servico_Simplificado"
                         CentraMDIFilho(Me, frm_Ordem_Servico_Simplificado, 1)
+                    Case Else
+                        frm_Ordem_Servico.txt_Codigo.Focus()
+                        frm_Chamou = "frm_Ordem_Servico"
+                        CentraMDIFilho(Me, frm_Ordem_Servico, 1)
                 End Select
             Else
                 ' This fallback gives the same result as Case 0.

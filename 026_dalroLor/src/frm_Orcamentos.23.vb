@@ -360,6 +360,12 @@ Partial Public Class frm_Orcamentos
 
                             CentraMDIFilho(frm_Principal, frm_Ordem_Servico_Simplificado, 1)
 
+                        Case Else
+
+                            If Not frm_Ordem_Servico.IsDisposed Then frm_Ordem_Servico.Dispose()
+
+                            CentraMDIFilho(frm_Principal, frm_Ordem_Servico, 1)
+
                     End Select
 
                 Else
