@@ -230,10 +230,9 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
                     'Get Saldo Adiantamento
                     Dim _saldoAdiantamento As Decimal = _financeiroRepositorio.ObterEntidadeAdiantamento(_entidadeRepositorio.ObterEntidade(CInt(txt_Entidade.Text)), Codigo_Empresa, Codigo_Filial).Sum(Function(x) x.ValorEntrada - x.ValorSaida)
                     If _saldoAdiantamento > 0 Then
-                        ' "#,###.00" prints no digit before the separator for values under 1, so
-                        ' 0.5 shows as "R$ ,50" under a comma-decimal culture. Separators follow
-                        ' the current culture.
-                        lbl_Entidade.Text &= If(Trim(lbl_Entidade.Text) <> "", " - ", "") & $"Saldo de Adiantamento: {_saldoAdiantamento.ToString("R$ #,###.00")}"
+                        ' "#,##0.00" keeps a digit before the separator, so 0.5 shows as "R$ 0,50"
+                        ' under a comma-decimal culture. Separators follow the current culture.
+                        lbl_Entidade.Text &= If(Trim(lbl_Entidade.Text) <> "", " - ", "") & $"Saldo de Adiantamento: {_saldoAdiantamento.ToString("R$ #,##0.00")}"
                     End If
 
                 End If

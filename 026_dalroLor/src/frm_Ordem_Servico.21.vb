@@ -186,10 +186,8 @@ Partial Public Class frm_Ordem_Servico
             Dim valorTotal = itens.Sum(Function(x) x.ValorEntrada - x.ValorSaida)
 
             If valorTotal > 0 Then
-                ' The format has no digit placeholder before the separator, so a balance of 0.50
-                ' shows with nothing before the decimal separator. Separators follow the current
-                ' culture.
-                lbl_Cliente.Text = String.Format("{0} - Saldo de Adiantamento: {1}", lbl_Cliente.Text, valorTotal.ToString("R$ #,###.00"))
+                ' A balance of 0.50 shows as "R$ 0.50". Separators follow the current culture.
+                lbl_Cliente.Text = String.Format("{0} - Saldo de Adiantamento: {1}", lbl_Cliente.Text, valorTotal.ToString("R$ #,##0.00"))
             End If
 
         Catch ex As Exception

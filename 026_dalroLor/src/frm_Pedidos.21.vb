@@ -234,7 +234,7 @@ Partial Public Class frm_Pedidos
             Dim listaAdiantamento = _financeiroRepositorio.ObterEntidadeAdiantamento(_entidadeRepositorio.ObterEntidade(CInt(txt_Cliente.Text)), Codigo_Empresa, Codigo_Filial)
             Dim saldoAdiantamento = listaAdiantamento.Sum(Function(x) x.ValorEntrada - x.ValorSaida)
             If saldoAdiantamento > 0 Then
-                lbl_Cliente.Text = $"{lbl_Cliente.Text} - Saldo de Adiantamento: {CType(saldoAdiantamento, Decimal).ToString("R$ #,###.00")}"
+                lbl_Cliente.Text = $"{lbl_Cliente.Text} - Saldo de Adiantamento: {CType(saldoAdiantamento, Decimal).ToString("R$ #,##0.00")}"
             End If
         Catch ex As Exception
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
