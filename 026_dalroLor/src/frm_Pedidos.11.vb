@@ -45,7 +45,7 @@ Partial Public Class frm_Pedidos
                         If Not IsDBNull(.Fields("CD_TABELA_PRECO").Value) Then
                             If Funcoes.retornarValorConsulta(Of Boolean)(String.Format("SELECT X_ATIVO FROM TBL_TABELA_PRECOS WHERE CD_TABELA_PRECO = {0}", rs_Consulta.Fields("CD_TABELA_PRECO").Value), False, False) Then
                                 txt_Tabela_Preco.Text = .Fields("CD_TABELA_PRECO").Value
-                                lbl_Tabela_Preco.Text = .Fields("DS_TABELA_PRECO").Value
+                                lbl_Tabela_Preco.Text = .Fields("DS_TABELA_PRECO").Value & ""
                             Else
                                 txt_Tabela_Preco.Text = ""
                                 lbl_Tabela_Preco.Text = ""
@@ -104,7 +104,7 @@ Partial Public Class frm_Pedidos
 
                             Abrir_RecordSet(Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, rs_Consulta02, xSql)
                             xSql = String.Empty
-                            If Not IsDBNull(.Fields("DS_ENTIDADE").Value) Then
+                            If .RecordCount > 0 AndAlso Not IsDBNull(.Fields("DS_ENTIDADE").Value) Then
                                 lbl_Transportador.Text = .Fields("DS_ENTIDADE").Value
                             Else
                                 lbl_Transportador.Text = ""
@@ -136,7 +136,7 @@ Partial Public Class frm_Pedidos
 
                             Abrir_RecordSet(Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, rs_Consulta03, xSql)
                             xSql = String.Empty
-                            If Not IsDBNull(.Fields("DS_ENTIDADE").Value) Then
+                            If .RecordCount > 0 AndAlso Not IsDBNull(.Fields("DS_ENTIDADE").Value) Then
                                 lbl_Transportador_Redespacho.Text = .Fields("DS_ENTIDADE").Value
                             Else
                                 lbl_Transportador_Redespacho.Text = ""
@@ -197,7 +197,7 @@ Partial Public Class frm_Pedidos
 
                             Abrir_RecordSet(Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, rs_Consulta04, xSql)
                             xSql = String.Empty
-                            lbl_Vendedor_Indicador_Venda.Text = .Fields("DS_ENTIDADE").Value
+                            lbl_Vendedor_Indicador_Venda.Text = If(.RecordCount > 0, .Fields("DS_ENTIDADE").Value, "")
                             .Close()
                             rs_Consulta04 = Nothing
                         End With
