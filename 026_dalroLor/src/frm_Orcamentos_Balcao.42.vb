@@ -21,7 +21,8 @@ Partial Public Class frm_Orcamentos_Balcao
     End Sub
 
     Private Sub txtEnderecoEntrega_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtEnderecoEntrega.Validating
-        If txtEnderecoEntrega.Text <> "" AndAlso Integer.Parse(txtEnderecoEntrega.Text) > 0 Then
+        Dim codigoEnderecoEntrega As Integer
+        If Integer.TryParse(txtEnderecoEntrega.Text, codigoEnderecoEntrega) AndAlso codigoEnderecoEntrega > 0 Then
 
             lblEnderecoEntrega.Text = _funcoesGenericasEnderecoEntrega.ObterDescricaoEnderecoEntrega(
                                             txtEnderecoEntrega.Text,
@@ -41,7 +42,7 @@ Partial Public Class frm_Orcamentos_Balcao
 
     Private Sub txt_PrDesconto_Enter(sender As Object, e As EventArgs) Handles txt_PrDesconto.Enter
         percentualDesconto = 0
-        If CDec(txt_PrDesconto.Text) > 0 Then percentualDesconto = CDec(txt_PrDesconto.Text)
+        If IsNumeric(txt_PrDesconto.Text) AndAlso CDec(txt_PrDesconto.Text) > 0 Then percentualDesconto = CDec(txt_PrDesconto.Text)
     End Sub
 
     Private Sub btnLote_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLote.Click
