@@ -390,6 +390,7 @@ Partial Public Class frm_Ordem_Servico
                     SQL = String.Empty
                     ' An unknown code flags the field and cancels validation, so focus stays in
                     ' the field.
+                    Try
                     If .RecordCount = 0 Then
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_PrEntrega, "Nenhum Prazo de Entrega com este Código.", ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
@@ -403,7 +404,9 @@ Partial Public Class frm_Ordem_Servico
                         ' An empty message removes the error icon left by an earlier invalid code.
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_PrEntrega, "", ErrorIconAlignment.MiddleLeft)
                     End If
+                    Finally
                     .Close()
+                    End Try
                     TbPrazo_Entrega = Nothing
                 End With
             Else

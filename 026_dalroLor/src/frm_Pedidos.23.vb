@@ -262,6 +262,7 @@ Partial Public Class frm_Pedidos
 
                     Mensagem = String.Empty
 
+                    Try
                     If .RecordCount = 0 Then
                         Call Procedures.Provider_Erro(frm_Principal.ErrorProvider,
                                                       txt_PrEntrega, "Nenhum Prazo de Entrega com este Código.",
@@ -286,7 +287,9 @@ Partial Public Class frm_Pedidos
                                                       ErrorIconAlignment.MiddleLeft)
                     End If
 
+                    Finally
                     .Close()
+                    End Try
                     TbPrEntrega = Nothing
                     TbPrEntrega1 = Nothing
                 End With
