@@ -416,6 +416,11 @@ Partial Public Class frm_Orcamentos_Balcao
                                 frm_Ordem_Servico_Simplificado.Dispose()
                             End If
                             CentraMDIFilho(frm_Principal, frm_Ordem_Servico_Simplificado)
+                        Case Else
+                            If frm_Ordem_Servico.IsDisposed = False Then
+                                frm_Ordem_Servico.Dispose()
+                            End If
+                            CentraMDIFilho(frm_Principal, frm_Ordem_Servico)
                     End Select
                 Else
                     If frm_Ordem_Servico.IsDisposed = False Then

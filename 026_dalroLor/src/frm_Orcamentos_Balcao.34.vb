@@ -210,9 +210,8 @@ Partial Public Class frm_Orcamentos_Balcao
                 Application.DoEvents()
                 Dim X_Tela_PadraoOrdemServico As String = Busca_Campo_Tabela(Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, "NR_TELA_ORDEM_SERVICO_ABRIR", "TBL_CONFIGURACOES_ORDEM_SERVICO", "CD_EMPRESA = " & Codigo_Empresa & " AND CD_FILIAL = " & Codigo_Filial, "", "")
                 If IsNumeric(X_Tela_PadraoOrdemServico) Then
-                    ' Config value 0 opens the full screen and 1 opens the simplified one. Any
-                    ' other numeric value opens nothing. A missing or non-numeric value falls back
-                    ' to the full screen.
+                    ' Config value 1 opens the simplified screen. Any other value, missing or not
+                    ' numeric, opens the full screen.
                     Select Case X_Tela_PadraoOrdemServico
                         Case 0 'TELA COMPLETA
 
@@ -225,6 +224,11 @@ Partial Public Class frm_Orcamentos_Balcao
 
                             If Not frm_Ordem_Servico_Simplificado.IsDisposed Then frm_Ordem_Servico_Simplificado.Dispose()
                             CentraMDIFilho(frm_Principal, frm_Ordem_Servico_Simplificado, 1)
+
+                        Case Else
+
+                            If Not frm_Ordem_Servico.IsDisposed Then frm_Ordem_Servico.Dispose()
+                            CentraMDIFilho(frm_Principal, frm_Ordem_Servico, 1)
 
                     End Select
                 Else
