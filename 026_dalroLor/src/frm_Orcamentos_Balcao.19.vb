@@ -303,9 +303,9 @@ Partial Public Class frm_Orcamentos_Balcao
     Private Sub txt_Cliente_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Cliente.Validating
         Try
             ' This removes the note line of the client held in txt_DescCampo, in the form
-            ' "Cliente: 15 - ABC", before the new code is checked. Replace with count 1 removes
-            ' only the first occurrence.
-            If IsNumeric(txt_DescCampo) Then
+            ' "Cliente: 15 - ABC", when the code was changed, before the new code is checked.
+            ' Replace with count 1 removes only the first occurrence.
+            If IsNumeric(txt_DescCampo) AndAlso txt_Cliente.Text <> txt_DescCampo Then
                 Dim DS_Fantasia As String = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, "DS_FANTASIA", "DBO.SEL_CLIENTES", "CD_ENTIDADE = " & txt_DescCampo, "", "")
                 txt_OBS.Text = Replace(txt_OBS.Text, "Cliente: " & txt_DescCampo & " - " & DS_Fantasia, "", 1)
             End If
