@@ -36,9 +36,9 @@ Partial Public Class frm_Orcamentos
                 ' A client-side cursor is what makes RecordCount report the real row count; a
                 ' server-side cursor can report -1 and the checks below would skip every row.
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
-                ' Invoices are found either by their own quote code or by this code appearing in
-                ' the imported quotes list.
-                cm_aux2 = "SELECT CD_LANCAMENTO, NR_DOCUMENTO, CD_ORCAMENTO FROM DBO.TBL_NOTAS_FATURAMENTO WHERE (CD_ORCAMENTO = " & lbl_Cod.Text & ") OR (CD_ORCAMENTOS_IMPORTADOS LIKE '%" & lbl_Cod.Text & "%')"
+                ' Invoices are found either by their own quote code or by this code appearing as a
+                ' whole number, not next to other digits, in the imported quotes list.
+                cm_aux2 = "SELECT CD_LANCAMENTO, NR_DOCUMENTO, CD_ORCAMENTO FROM DBO.TBL_NOTAS_FATURAMENTO WHERE (CD_ORCAMENTO = " & lbl_Cod.Text & ") OR (' ' + CD_ORCAMENTOS_IMPORTADOS + ' ' LIKE '%[^0-9]" & lbl_Cod.Text & "[^0-9]%')"
                 Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing, Tb_auxiliar2, cm_aux2)
                 cm_aux2 = String.Empty
 
