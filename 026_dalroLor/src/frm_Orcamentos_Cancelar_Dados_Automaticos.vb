@@ -517,9 +517,9 @@ Public Class frm_Orcamentos_Cancelar_Dados_Automaticos
 
             End Try
 
-            ' After an error the function returns Nothing. VB string comparison treats Nothing as
-            ' "", so the caller's check passes and the cascade continues.
+            ' After an error the function returns "ERRO", so the caller's check stops the cascade.
             Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod.Name, Me.Name)
+            Return "ERRO"
 
         End Try
     End Function
@@ -574,6 +574,7 @@ Public Class frm_Orcamentos_Cancelar_Dados_Automaticos
             End Try
 
             Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod.Name, Me.Name)
+            Return "ERRO"
 
         End Try
     End Function
