@@ -3,6 +3,7 @@ Imports ADODB
 ''' <summary>
 ''' Queries of the screens written for the missing forms (frm_Usuarios, frm_Volumetria,
 ''' frm_ControleEntregaConferencia): the values go as "?" parameters, in order, on CnBanco.
+''' Fechar_Recordset closes, for every screen, a recordset left open by an early exit or an error.
 ''' </summary>
 Friend Module Consulta_Parametros
 
@@ -24,6 +25,11 @@ Friend Module Consulta_Parametros
         Next
         Return Comando.Execute()
     End Function
+
+    ''' <summary>Closes a recordset that is open; one never opened, or already closed, is left as it is.</summary>
+    Friend Sub Fechar_Recordset(ByVal Rs As ADODB.Recordset)
+        If Rs IsNot Nothing AndAlso (Rs.State And ObjectStateEnum.adStateOpen) <> 0 Then Rs.Close()
+    End Sub
 
     ''' <summary>The rows of a recordset as a table, for a grid's DataSource.</summary>
     Friend Function Tabela_Recordset(ByVal Rs As ADODB.Recordset) As DataTable

@@ -446,8 +446,4 @@ Partial Public Class frm_Orcamentos_Balcao
 
     End Sub
 
-    Private Sub Fechar_Recordset(ByVal Rs As ADODB.Recordset)
-        If Rs IsNot Nothing AndAlso (Rs.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then Rs.Close()
-    End Sub
-
 End Class

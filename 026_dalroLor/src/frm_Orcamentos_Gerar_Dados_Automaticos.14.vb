@@ -38,7 +38,7 @@ Partial Public Class frm_Orcamentos_Gerar_Dados_Automaticos
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         Finally
-            Fechar_RecordSet_Aberto(RsTemp)
+            Fechar_Recordset(RsTemp)
         End Try
 
     End Function
@@ -240,14 +240,10 @@ Partial Public Class frm_Orcamentos_Gerar_Dados_Automaticos
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Gera_Contas_AReceber = False
         Finally
-            Fechar_RecordSet_Aberto(RsTemp_SEL)
-            Fechar_RecordSet_Aberto(RsTemp_LAN)
-            Fechar_RecordSet_Aberto(RsTemp_PRC)
+            Fechar_Recordset(RsTemp_SEL)
+            Fechar_Recordset(RsTemp_LAN)
+            Fechar_Recordset(RsTemp_PRC)
         End Try
 
     End Function
-
-    Private Sub Fechar_RecordSet_Aberto(ByVal Rs As ADODB.Recordset)
-        If Rs IsNot Nothing AndAlso (Rs.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then Rs.Close()
-    End Sub
 End Class

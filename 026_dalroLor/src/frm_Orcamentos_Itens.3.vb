@@ -288,17 +288,13 @@ Partial Public Class frm_Orcamentos_Itens
             Busca_CME_Natureza = String.Empty
 
         Catch ex As Exception
-            FecharRecordSet(rst)
-            FecharRecordSet(rst_Cme)
-            FecharRecordSet(rst_Cme_SubGrupo)
-            FecharRecordSet(rst_Cme_Filial)
+            Fechar_Recordset(rst)
+            Fechar_Recordset(rst_Cme)
+            Fechar_Recordset(rst_Cme_SubGrupo)
+            Fechar_Recordset(rst_Cme_Filial)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Function
-
-    Private Sub FecharRecordSet(ByVal rs As Recordset)
-        If rs IsNot Nothing AndAlso rs.State = 1 Then rs.Close()
-    End Sub
 
     'permissao de edição/exclusão de itens levando em consideração a situação da Casta do Cliente.
     Private Function ValidarEdicaoPermissaoSituacao(acao As String) As Boolean
