@@ -15,20 +15,12 @@ Public Class Notas_Faturamento_Servicos_Parcelas_Tests
 
     ''' <summary>Runs Acao on a connection to this test's schema, which Tabelas fills first and which is dropped after.</summary>
     Private Shared Function Com_Banco(Tabelas As String, Acao As Action) As List(Of String)
-        Return Tela_Teste.Executar(
+        Return Tela_Teste.Na_Filial(Esquema, Tabelas,
+            Function(Sql) Regex.Replace(Regex.Replace(Replace(Replace(Replace(Sql, " WITH (NOLOCK)", ""), "';' + ", "';' || "), " + ';'", " || ';'"),
+                                                      "\bDBO\.", "", RegexOptions.IgnoreCase), "\bISNULL\(", "COALESCE(", RegexOptions.IgnoreCase),
             Sub()
                 Thread.CurrentThread.CurrentCulture = New CultureInfo("pt-BR")
-                Tela_Teste.Principal_Sem_Login()
-                System.Configuration.ConfigurationManager.RefreshSection("connectionStrings")
-                Tela_Teste.Em_Esquema(Esquema, Tabelas,
-                    Function(Sql) Regex.Replace(Regex.Replace(Replace(Replace(Replace(Sql, " WITH (NOLOCK)", ""), "';' + ", "';' || "), " + ';'", " || ';'"),
-                                                              "\bDBO\.", "", RegexOptions.IgnoreCase), "\bISNULL\(", "COALESCE(", RegexOptions.IgnoreCase),
-                    Sub()
-                        Variaveis.Codigo_Empresa = 1
-                        Variaveis.Codigo_Filial = 1
-                        Variaveis.Codigo_Usuario = 1
-                        Acao()
-                    End Sub)
+                Acao()
             End Sub)
     End Function
 

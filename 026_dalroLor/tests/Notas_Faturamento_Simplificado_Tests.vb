@@ -11,19 +11,7 @@ Public Class Notas_Faturamento_Simplificado_Tests
 
     ''' <summary>Runs Acao on a connection to this test's schema, which Tabelas fills first and which is dropped after.</summary>
     Private Shared Function Com_Banco(Tabelas As String, Acao As Action) As List(Of String)
-        Return Tela_Teste.Executar(
-            Sub()
-                Tela_Teste.Principal_Sem_Login()
-                System.Configuration.ConfigurationManager.RefreshSection("connectionStrings")
-                Runtime.CompilerServices.RuntimeHelpers.RunClassConstructor(GetType(Funcoes).TypeHandle)
-                Tela_Teste.Em_Esquema(Esquema, Tabelas, Function(Sql) Replace(Sql, "DBO.", "", Compare:=CompareMethod.Text),
-                    Sub()
-                        Variaveis.Codigo_Empresa = 1
-                        Variaveis.Codigo_Filial = 1
-                        Variaveis.Codigo_Usuario = 1
-                        Acao()
-                    End Sub)
-            End Sub)
+        Return Tela_Teste.Na_Filial(Esquema, Tabelas, Function(Sql) Replace(Sql, "DBO.", "", Compare:=CompareMethod.Text), Acao)
     End Function
 
     ''' <summary>

@@ -12,17 +12,7 @@ Public Class Orcamentos_Balcao_Ordem_Compra_Cancelamento_Tests
 
     ''' <summary>Runs Acao on a connection to this test's schema, which Tabelas fills first and which is dropped after.</summary>
     Private Shared Function Com_Banco(Tabelas As String, Acao As Action) As List(Of String)
-        Return Tela_Teste.Executar(
-            Sub()
-                Tela_Teste.Principal_Sem_Login()
-                Tela_Teste.Em_Esquema(Esquema, Tabelas, AddressOf Tela_Teste.Sem_Dialeto,
-                    Sub()
-                        Variaveis.Codigo_Empresa = 1
-                        Variaveis.Codigo_Filial = 1
-                        Variaveis.Codigo_Usuario = 1
-                        Acao()
-                    End Sub)
-            End Sub)
+        Return Tela_Teste.Na_Filial(Esquema, Tabelas, AddressOf Tela_Teste.Sem_Dialeto, Acao)
     End Function
 
     ''' <summary>The screen as its designer builds it (the Form, then its controls and their Handles), without the constructor.</summary>

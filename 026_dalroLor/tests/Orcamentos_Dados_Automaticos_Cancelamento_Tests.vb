@@ -36,17 +36,10 @@ Public Class Orcamentos_Dados_Automaticos_Cancelamento_Tests
 
     ''' <summary>Runs Acao on a connection to this test's schema, which Dados fills after the tables and which is dropped after.</summary>
     Private Shared Function Com_Banco(Dados As String, Acao As Action) As List(Of String)
-        Return Tela_Teste.Executar(
+        Return Tela_Teste.Na_Filial(Esquema, Tabelas & Dados, AddressOf Tela_Teste.Sem_Dialeto,
             Sub()
-                Tela_Teste.Principal_Sem_Login()
-                Tela_Teste.Em_Esquema(Esquema, Tabelas & Dados, AddressOf Tela_Teste.Sem_Dialeto,
-                    Sub()
-                        Variaveis.Codigo_Empresa = 1
-                        Variaveis.Codigo_Filial = 1
-                        Variaveis.Codigo_Usuario = 1
-                        Variaveis.X_Regra_Pis_Cofins_CSLL = False
-                        Acao()
-                    End Sub)
+                Variaveis.X_Regra_Pis_Cofins_CSLL = False
+                Acao()
             End Sub)
     End Function
 

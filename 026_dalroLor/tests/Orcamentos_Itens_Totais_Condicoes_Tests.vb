@@ -33,19 +33,10 @@ Public Class Orcamentos_Itens_Totais_Condicoes_Tests
 
     ''' <summary>Runs Acao on a connection to this test's schema, which Tabelas fills first and which is dropped after.</summary>
     Private Shared Function Com_Banco(Tabelas As String, Acao As Action) As List(Of String)
-        Return Tela_Teste.Executar(
+        Return Tela_Teste.Na_Filial(Esquema, Tabelas, Function(Sql) Regex.Replace(Tela_Teste.Sem_Dialeto(Sql), "\bISNULL\(", "COALESCE(", RegexOptions.IgnoreCase),
             Sub()
                 Thread.CurrentThread.CurrentCulture = New CultureInfo("pt-BR")
-                Tela_Teste.Principal_Sem_Login()
-                System.Configuration.ConfigurationManager.RefreshSection("connectionStrings")
-                Runtime.CompilerServices.RuntimeHelpers.RunClassConstructor(GetType(Funcoes).TypeHandle)
-                Tela_Teste.Em_Esquema(Esquema, Tabelas, Function(Sql) Regex.Replace(Tela_Teste.Sem_Dialeto(Sql), "\bISNULL\(", "COALESCE(", RegexOptions.IgnoreCase),
-                    Sub()
-                        Variaveis.Codigo_Empresa = 1
-                        Variaveis.Codigo_Filial = 1
-                        Variaveis.Codigo_Usuario = 1
-                        Acao()
-                    End Sub)
+                Acao()
             End Sub)
     End Function
 

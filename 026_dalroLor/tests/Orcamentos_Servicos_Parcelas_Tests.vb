@@ -13,17 +13,10 @@ Public Class Orcamentos_Servicos_Parcelas_Tests
 
     ''' <summary>Runs Acao on a connection to this test's schema, which Tabelas fills first and which is dropped after.</summary>
     Private Shared Function Com_Banco(Tabelas As String, Acao As Action) As List(Of String)
-        Return Tela_Teste.Executar(
+        Return Tela_Teste.Na_Filial(Esquema, Tabelas, AddressOf Tela_Teste.Sem_Dialeto,
             Sub()
                 Thread.CurrentThread.CurrentCulture = New CultureInfo("pt-BR")
-                Tela_Teste.Principal_Sem_Login()
-                Tela_Teste.Em_Esquema(Esquema, Tabelas, AddressOf Tela_Teste.Sem_Dialeto,
-                    Sub()
-                        Variaveis.Codigo_Empresa = 1
-                        Variaveis.Codigo_Filial = 1
-                        Variaveis.Codigo_Usuario = 1
-                        Acao()
-                    End Sub)
+                Acao()
             End Sub)
     End Function
 

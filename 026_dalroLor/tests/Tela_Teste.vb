@@ -117,6 +117,28 @@ Friend Module Tela_Teste
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Runs Acao as the program runs it (Executar), with the main window built, on schema Esquema made by Tabelas
+    ''' (Em_Esquema, each command through Traducao), for company 1, branch 1 and user 1. The program's modules open their
+    ''' data context on the login's "Empresarial" entry when they start, which Mono no longer finds once other tests
+    ''' have built screens: it is read again first.
+    ''' </summary>
+    Public Function Na_Filial(Esquema As String, Tabelas As String, Traducao As Func(Of String, String), Acao As Action) As List(Of String)
+        Return Executar(
+            Sub()
+                Principal_Sem_Login()
+                System.Configuration.ConfigurationManager.RefreshSection("connectionStrings")
+                Runtime.CompilerServices.RuntimeHelpers.RunClassConstructor(GetType(Funcoes).TypeHandle)
+                Em_Esquema(Esquema, Tabelas, Traducao,
+                    Sub()
+                        Variaveis.Codigo_Empresa = 1
+                        Variaveis.Codigo_Filial = 1
+                        Variaveis.Codigo_Usuario = 1
+                        Acao()
+                    End Sub)
+            End Sub)
+    End Function
+
     ''' <summary>SQL Server's dialect as most screens write it, for PostgreSQL: no " WITH (NOLOCK)" hint, no DBO. prefix.</summary>
     Public Function Sem_Dialeto(Sql As String) As String
         Return Replace(Replace(Sql, " WITH (NOLOCK)", ""), "DBO.", "", Compare:=CompareMethod.Text)
