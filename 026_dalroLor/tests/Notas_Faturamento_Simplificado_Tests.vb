@@ -15,17 +15,6 @@ Public Class Notas_Faturamento_Simplificado_Tests
     End Function
 
     ''' <summary>
-    ''' The screen as its designer builds it (the Form, then its controls and their Handles), without the constructor's
-    ''' services, whose data context Mono no longer finds configured once a screen was built in this run.
-    ''' </summary>
-    Private Shared Function Tela_Simplificada() As frm_Notas_Faturamento_Simplificado
-        Dim Tela = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(frm_Notas_Faturamento_Simplificado)), frm_Notas_Faturamento_Simplificado)
-        GetType(Form).GetConstructor(Type.EmptyTypes).Invoke(Tela, Nothing)
-        GetType(frm_Notas_Faturamento_Simplificado).GetMethod("InitializeComponent", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Tela, Nothing)
-        Return Tela
-    End Function
-
-    ''' <summary>
     ''' Only the discount typed on an invoice: the screen marks its values as changed, so saving writes the discount
     ''' (VL_DESCONTO is written only when that mark is set).
     ''' </summary>
@@ -34,7 +23,7 @@ Public Class Notas_Faturamento_Simplificado_Tests
         Dim Alterou As Boolean
         Com_Banco("SELECT 1",
             Sub()
-                Using Tela = Tela_Simplificada()
+                Using Tela = Tela_Teste.Desenhada(Of frm_Notas_Faturamento_Simplificado)()
                     Dim Marca = GetType(frm_Notas_Faturamento_Simplificado).GetField("X_Alterou_Valores", BindingFlags.Instance Or BindingFlags.NonPublic)
                     Marca.SetValue(Tela, False)
                     Achar(Of TextBox)(Tela, "txt_VlDesconto").Text = "10,00"

@@ -20,14 +20,6 @@ Public Class Orcamentos_Agenda_Ordem_Servico_Tests
         Return Tela_Teste.Na_Filial(Esquema, Tabelas, AddressOf Traducao, Acao)
     End Function
 
-    ''' <summary>The screen as its designer builds it (the Form, then its controls and their Handles), without the constructor's services.</summary>
-    Private Shared Function Tela_Orcamentos() As frm_Orcamentos
-        Dim Tela = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(frm_Orcamentos)), frm_Orcamentos)
-        GetType(Form).GetConstructor(Type.EmptyTypes).Invoke(Tela, Nothing)
-        GetType(frm_Orcamentos).GetMethod("InitializeComponent", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Tela, Nothing)
-        Return Tela
-    End Function
-
     ''' <summary>
     ''' A new calendar entry for a quote whose client field is empty: the entry cannot be written; the click handler
     ''' reports the error itself and leaves no calendar row, instead of the exception escaping it.
@@ -40,7 +32,7 @@ Public Class Orcamentos_Agenda_Ordem_Servico_Tests
                   "DS_LOCAL VARCHAR(60), DT_COMPROMISSO TIMESTAMP, HR_INICIAL VARCHAR(8), HR_FINAL VARCHAR(8), X_CONFIDENCIAL INT, CD_USUARIO_COMPROMISSO INT, " &
                   "CD_ENTIDADE INT, CD_DEPARTAMENTO INT, DS_OBS VARCHAR(200), CD_ORCAMENTO INT, DT_ATUALIZACAO TIMESTAMP)",
             Sub()
-                Using Tela = Tela_Orcamentos()
+                Using Tela = Tela_Teste.Desenhada(Of frm_Orcamentos)()
                     Achar(Of Control)(Tela, "lbl_Cod").Text = "7"
                     Achar(Of Control)(Tela, "txt_DtRetorno").Text = "10/01/2027"
                     Achar(Of Control)(Tela, "txt_Cliente").Text = ""
@@ -74,7 +66,7 @@ Public Class Orcamentos_Agenda_Ordem_Servico_Tests
                   "DS_SERVICO VARCHAR(60), DS_OBS VARCHAR(200), DT_CADASTRO TIMESTAMP, DT_ATUALIZACAO TIMESTAMP, NR_QUANTIDADE NUMERIC, VL_UNITARIO NUMERIC, " &
                   "VL_TOTAL NUMERIC, CD_TECNICO INT)",
             Sub()
-                Using Tela = Tela_Orcamentos()
+                Using Tela = Tela_Teste.Desenhada(Of frm_Orcamentos)()
                     Achar(Of Control)(Tela, "lbl_Cod").Text = "7"
                     Achar(Of Control)(Tela, "txt_Codigo").Text = "7"
                     GetType(frm_Orcamentos).GetMethod("Gerar_Ordem_Servico_Individual_Servico", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Tela, Nothing)

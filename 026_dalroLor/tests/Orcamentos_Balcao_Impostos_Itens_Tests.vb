@@ -14,14 +14,6 @@ Public Class Orcamentos_Balcao_Impostos_Itens_Tests
         Return Tela_Teste.Na_Filial(Esquema, Tabelas, AddressOf Tela_Teste.Sem_Dialeto, Acao)
     End Function
 
-    ''' <summary>The screen as its designer builds it (the Form, then its controls), without the constructor's services.</summary>
-    Private Shared Function Tela_Balcao() As frm_Orcamentos_Balcao
-        Dim Tela = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(frm_Orcamentos_Balcao)), frm_Orcamentos_Balcao)
-        GetType(Form).GetConstructor(Type.EmptyTypes).Invoke(Tela, Nothing)
-        GetType(frm_Orcamentos_Balcao).GetMethod("InitializeComponent", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Tela, Nothing)
-        Return Tela
-    End Function
-
     ''' <summary>
     ''' An earlier service left a CSLL rate of 5; the next service's CME withholds INSS and CSLL, but the company has no
     ''' INSS rate, so the lookup stops with an error: no rate of the earlier service is left for the new one.
@@ -35,7 +27,7 @@ Public Class Orcamentos_Balcao_Impostos_Itens_Tests
                   "INSERT INTO TBL_IMPOSTOS VALUES (1, NULL, 1.5, 1); " &
                   "CREATE TABLE SEL_MATERIAIS (CD_MATERIAL INT, DS_REGRA_OBS_IMPOSTOS_SERVICOS VARCHAR(100), PR_INSS NUMERIC, PR_IRRF NUMERIC)",
             Sub()
-                Using Tela = Tela_Balcao()
+                Using Tela = Tela_Teste.Desenhada(Of frm_Orcamentos_Balcao)()
                     Dim Aliquota = GetType(frm_Orcamentos_Balcao).GetField("Aliquota_CSLL", BindingFlags.Instance Or BindingFlags.NonPublic)
                     Aliquota.SetValue(Tela, "5")
                     GetType(frm_Orcamentos_Balcao).GetMethod("Get_Aliquota_Impostos", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Tela, {"1", "7"})

@@ -15,14 +15,6 @@ Public Class Orcamentos_Balcao_Ordem_Compra_Cancelamento_Tests
         Return Tela_Teste.Na_Filial(Esquema, Tabelas, AddressOf Tela_Teste.Sem_Dialeto, Acao)
     End Function
 
-    ''' <summary>The screen as its designer builds it (the Form, then its controls and their Handles), without the constructor.</summary>
-    Private Shared Function Tela_Balcao() As frm_Orcamentos_Balcao
-        Dim Tela = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(frm_Orcamentos_Balcao)), frm_Orcamentos_Balcao)
-        GetType(Form).GetConstructor(Type.EmptyTypes).Invoke(Tela, Nothing)
-        GetType(frm_Orcamentos_Balcao).GetMethod("InitializeComponent", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Tela, Nothing)
-        Return Tela
-    End Function
-
     Private Shared Function Chamar(Tela As frm_Orcamentos_Balcao, Nome As String, ParamArray Argumentos() As Object) As Object
         Return GetType(frm_Orcamentos_Balcao).GetMethod(Nome, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Tela, Argumentos)
     End Function
@@ -37,7 +29,7 @@ Public Class Orcamentos_Balcao_Ordem_Compra_Cancelamento_Tests
         Com_Banco("CREATE TABLE TBL_ORCAMENTOS (CD_ORCAMENTO INT, NR_ORDEM_COMPRA VARCHAR(100), CD_ENTIDADE INT); " &
                   "INSERT INTO TBL_ORCAMENTOS VALUES (10, 'OC-1;OC-2;OC-3', 7)",
             Sub()
-                Using Tela = Tela_Balcao()
+                Using Tela = Tela_Teste.Desenhada(Of frm_Orcamentos_Balcao)()
                     Achar(Of TextBox)(Tela, "txt_Cliente").Text = "7"
                     Achar(Of TextBox)(Tela, "txt_NrOrdemCompra").Text = "OC-2"
                     Repetida = CBool(Chamar(Tela, "Verifica_Ordem_Compra"))
@@ -55,7 +47,7 @@ Public Class Orcamentos_Balcao_Ordem_Compra_Cancelamento_Tests
         Dim Resposta As String = ""
         Com_Banco("SELECT 1",
             Sub()
-                Using Tela = Tela_Balcao()
+                Using Tela = Tela_Teste.Desenhada(Of frm_Orcamentos_Balcao)()
                     Resposta = CStr(Chamar(Tela, "verificaBaixasCancelamento", "5"))
                 End Using
             End Sub)

@@ -26,14 +26,6 @@ Public Class Orcamentos_Balcao_Servicos_Producao_Tests
         Return Tela_Teste.Na_Filial(Esquema, Tabelas, AddressOf Traducao, Acao)
     End Function
 
-    ''' <summary>The screen as its designer builds it, without the constructor's services.</summary>
-    Private Shared Function Tela_Balcao() As frm_Orcamentos_Balcao
-        Dim Tela = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(frm_Orcamentos_Balcao)), frm_Orcamentos_Balcao)
-        GetType(Form).GetConstructor(Type.EmptyTypes).Invoke(Tela, Nothing)
-        GetType(frm_Orcamentos_Balcao).GetMethod("InitializeComponent", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Tela, Nothing)
-        Return Tela
-    End Function
-
     Private Shared Function Chamar(Tela As frm_Orcamentos_Balcao, Metodo As String) As Object
         Return GetType(frm_Orcamentos_Balcao).GetMethod(Metodo, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Tela, Nothing)
     End Function
@@ -73,7 +65,7 @@ Public Class Orcamentos_Balcao_Servicos_Producao_Tests
                   "CREATE FUNCTION SP_CALCULA_IMPOSTOS_PEDIDOS_SERVICOS(BIGINT, INT, INT, INT) RETURNS INT LANGUAGE SQL AS " &
                   "$$ UPDATE TBL_PEDIDOS_SERVICOS SET X_IMPOSTOS_CALCULADOS = TRUE WHERE CD_PEDIDO = $1 AND CD_ITEM = $2; SELECT 1 $$",
             Sub()
-                Using Tela = Tela_Balcao()
+                Using Tela = Tela_Teste.Desenhada(Of frm_Orcamentos_Balcao)()
                     Achar(Of Label)(Tela, "lbl_Cod").Text = "7"
                     Achar(Of TextBox)(Tela, "txt_Cliente").Text = "2"
                     Achar(Of TextBox)(Tela, "txt_Vendedor").Text = "3"
@@ -97,7 +89,7 @@ Public Class Orcamentos_Balcao_Servicos_Producao_Tests
                   "CD_STATUS INT, CD_CLIENTE INT, CD_ORCAMENTO INT, DS_OBS VARCHAR(200), DT_ENTREGA TIMESTAMP, DT_ENTRADA TIMESTAMP, DT_CADASTRO TIMESTAMP, DT_ATUALIZACAO TIMESTAMP); " &
                   "CREATE TABLE SEL_ORCAMENTOS_ITENS (CD_ORCAMENTO INT, CD_MATERIAL INT, CD_LOTE INT, DS_MATERIAL VARCHAR(60), DS_UNIDADE VARCHAR(6), NR_QUANTIDADE NUMERIC, CD_ALMOXARIFADO INT)",
             Sub()
-                Using Tela = Tela_Balcao()
+                Using Tela = Tela_Teste.Desenhada(Of frm_Orcamentos_Balcao)()
                     Achar(Of Label)(Tela, "lbl_Cod").Text = "55"
                     Achar(Of TextBox)(Tela, "txt_Cliente").Text = "2"
                     Achar(Of TextBox)(Tela, "txt_DtEntrega").Text = "2026-05-10"

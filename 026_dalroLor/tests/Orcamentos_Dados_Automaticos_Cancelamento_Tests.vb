@@ -43,14 +43,6 @@ Public Class Orcamentos_Dados_Automaticos_Cancelamento_Tests
             End Sub)
     End Function
 
-    ''' <summary>A screen as its designer builds it (the Form, then its controls), without its constructor.</summary>
-    Private Shared Function Tela(Of T As Form)() As T
-        Dim Nova = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(T)), T)
-        GetType(Form).GetConstructor(Type.EmptyTypes).Invoke(Nova, Nothing)
-        GetType(T).GetMethod("InitializeComponent", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Nova, Nothing)
-        Return Nova
-    End Function
-
     Private Shared Sub Chamar(Alvo As Object, Metodo As String, ParamArray Argumentos As Object())
         Alvo.GetType().GetMethod(Metodo, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Alvo, Argumentos)
     End Sub
@@ -64,7 +56,7 @@ Public Class Orcamentos_Dados_Automaticos_Cancelamento_Tests
         Dim Titulos As String() = Nothing
         Com_Banco("INSERT INTO TBL_FINANCEIRO_TITULOS_ARECEBER VALUES (500, 50, NULL, 1), (501, 50, NULL, 1)",
             Sub()
-                Using Cancelar = Tela(Of frm_Orcamentos_Cancelar_Dados_Automaticos)()
+                Using Cancelar = Tela_Teste.Desenhada(Of frm_Orcamentos_Cancelar_Dados_Automaticos)()
                     Dim Grade = Achar(Of DataGridView)(Cancelar, "dgv_Pesquisa")
                     Grade.Rows.Add(4)
                     Grade.Rows(3).Cells("CD_LANCAMENTO").Value = 50
@@ -89,7 +81,7 @@ Public Class Orcamentos_Dados_Automaticos_Cancelamento_Tests
                   "INSERT INTO TBL_FINANCEIRO_TITULOS_ARECEBER_BAIXAS VALUES (500, 1, 1, 1, NULL), (500, 2, 1, 1, NULL); " &
                   "INSERT INTO TBL_ENTIDADES_ADIANTAMENTOS VALUES (500, 1, 1, 1, 1, NULL), (500, 2, 1, 1, 1, NULL)",
             Sub()
-                Using Gerar = Tela(Of frm_Orcamentos_Gerar_Dados_Automaticos)()
+                Using Gerar = Tela_Teste.Desenhada(Of frm_Orcamentos_Gerar_Dados_Automaticos)()
                     Chamar(Gerar, "Cancela_Faturamento", 50L)
                 End Using
                 Baixas = Tela_Teste.Linhas("SELECT NR_PARCELA FROM TBL_FINANCEIRO_TITULOS_ARECEBER_BAIXAS")
@@ -107,7 +99,7 @@ Public Class Orcamentos_Dados_Automaticos_Cancelamento_Tests
         Dim Titulos As String() = Nothing
         Com_Banco("INSERT INTO TBL_FINANCEIRO_TITULOS_ARECEBER VALUES (500, 50, NULL, 1), (501, 50, NULL, 1)",
             Sub()
-                Using Gerar = Tela(Of frm_Orcamentos_Gerar_Dados_Automaticos)()
+                Using Gerar = Tela_Teste.Desenhada(Of frm_Orcamentos_Gerar_Dados_Automaticos)()
                     Chamar(Gerar, "Cancela_Faturamento", 50L)
                 End Using
                 Titulos = Tela_Teste.Linhas("SELECT CD_LANCAMENTO FROM TBL_FINANCEIRO_TITULOS_ARECEBER")

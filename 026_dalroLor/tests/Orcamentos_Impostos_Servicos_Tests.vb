@@ -24,14 +24,6 @@ Public Class Orcamentos_Impostos_Servicos_Tests
         Return Tela_Teste.Na_Filial(Esquema, Tabelas, AddressOf Traducao, Acao)
     End Function
 
-    ''' <summary>The screen as its designer builds it (the Form, then its controls), without the constructor's services.</summary>
-    Private Shared Function Tela_Orcamentos() As frm_Orcamentos
-        Dim Tela = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(frm_Orcamentos)), frm_Orcamentos)
-        GetType(Form).GetConstructor(Type.EmptyTypes).Invoke(Tela, Nothing)
-        GetType(frm_Orcamentos).GetMethod("InitializeComponent", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Tela, Nothing)
-        Return Tela
-    End Function
-
     Private Const Tabelas_Pedido As String =
         "CREATE FUNCTION GETDATE() RETURNS TIMESTAMP LANGUAGE SQL AS 'SELECT LOCALTIMESTAMP'; " &
         "CREATE TABLE TMP_IMPORTAR_LANCAMENTOS (CD_ID SERIAL, CD_LANCAMENTO INT, CD_ITEM INT, CD_IMPORTACAO INT, CD_TIPO_DOCUMENTO INT, " &
@@ -70,7 +62,7 @@ Public Class Orcamentos_Impostos_Servicos_Tests
         Dim Calculadas As String() = Nothing
         Com_Banco(Tabelas_Pedido,
             Sub()
-                Using Tela = Tela_Orcamentos()
+                Using Tela = Tela_Teste.Desenhada(Of frm_Orcamentos)()
                     Achar(Of Label)(Tela, "lbl_Cod").Text = "3"
                     Achar(Of Label)(Tela, "lbl_Cliente").Text = "CLIENTE  -  CIDADE/SP"
                     Achar(Of TextBox)(Tela, "txt_Vendedor").Text = "5"
@@ -93,7 +85,7 @@ Public Class Orcamentos_Impostos_Servicos_Tests
         Dim Csll As String = Nothing
         Com_Banco("SELECT 1",
             Sub()
-                Using Tela = Tela_Orcamentos()
+                Using Tela = Tela_Teste.Desenhada(Of frm_Orcamentos)()
                     Dim Campo = GetType(frm_Orcamentos).GetField("Aliquota_CSLL", BindingFlags.Instance Or BindingFlags.NonPublic)
                     Campo.SetValue(Tela, "1")
                     GetType(frm_Orcamentos).GetMethod("Get_Aliquota_Impostos", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Tela, {"5933", "7"})

@@ -40,22 +40,11 @@ Public Class Orcamentos_Itens_Totais_Condicoes_Tests
             End Sub)
     End Function
 
-    ''' <summary>
-    ''' A screen as its designer builds it (the Form, then its controls and their Handles), without the constructor's
-    ''' services and repositories.
-    ''' </summary>
-    Private Shared Function Construir(Of T As Form)() As T
-        Dim Tela = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(T)), T)
-        GetType(Form).GetConstructor(Type.EmptyTypes).Invoke(Tela, Nothing)
-        GetType(T).GetMethod("InitializeComponent", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Tela, Nothing)
-        Return Tela
-    End Function
-
     ''' <summary>The item screen, with the quote screen it reads the header from made the program's frm_Orcamentos.</summary>
     Private Shared Function Tela_Itens(Cabecalho As frm_Orcamentos) As frm_Orcamentos_Itens
         Dim Forms = Tela_Teste.Formularios()
         Forms.GetType().GetField("m_frm_Orcamentos", BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).SetValue(Forms, Cabecalho)
-        Return Construir(Of frm_Orcamentos_Itens)()
+        Return Tela_Teste.Desenhada(Of frm_Orcamentos_Itens)()
     End Function
 
     Private Shared Function Campo(Nome As String) As FieldInfo
@@ -75,7 +64,7 @@ Public Class Orcamentos_Itens_Totais_Condicoes_Tests
         Dim Produtos As Double, Quantidade As Double
         Com_Banco(Itens & "INSERT INTO SEL_ORCAMENTOS_ITENS (CD_ORCAMENTO, CD_ITEM, NR_QUANTIDADE, VL_TOTAL) VALUES (5, 1, 1, 100), (5, 2, 2, 50)",
             Sub()
-                Using Cabecalho = Construir(Of frm_Orcamentos)(), Tela = Tela_Itens(Cabecalho)
+                Using Cabecalho = Tela_Teste.Desenhada(Of frm_Orcamentos)(), Tela = Tela_Itens(Cabecalho)
                     Achar(Of TextBox)(Tela, "ed_Orcamento").Text = "5"
                     Tela.Carrega_Valores_Item("")
                     Produtos = CDbl(Achar(Of TextBox)(Tela, "ed_TotalVl_Produtos").Text)
@@ -98,7 +87,7 @@ Public Class Orcamentos_Itens_Totais_Condicoes_Tests
                   "INSERT INTO TBL_ENTIDADES_CONDICOES_ESPECIAIS VALUES (200, 3, NULL, NULL, 0, 10); " &
                   "CREATE TABLE TBL_MATERIAIS (CD_MATERIAL INT, CD_SUBGRUPO INT); INSERT INTO TBL_MATERIAIS VALUES (7, NULL)",
             Sub()
-                Using Cabecalho = Construir(Of frm_Orcamentos)(), Tela = Tela_Itens(Cabecalho)
+                Using Cabecalho = Tela_Teste.Desenhada(Of frm_Orcamentos)(), Tela = Tela_Itens(Cabecalho)
                     Achar(Of TextBox)(Cabecalho, "txt_Cliente").Text = "200"
                     Achar(Of TextBox)(Cabecalho, "txt_FrPagto").Text = "3"
                     Achar(Of TextBox)(Tela, "txt_Produto").Text = "7"
@@ -124,7 +113,7 @@ Public Class Orcamentos_Itens_Totais_Condicoes_Tests
         Dim Margem As Double
         Com_Banco(Itens & "INSERT INTO SEL_ORCAMENTOS_ITENS (CD_ORCAMENTO, CD_ITEM, CD_ID, NR_QUANTIDADE, VL_TOTAL, VL_CUSTO_FINAL) VALUES (5, 1, 1, 1, 100, 80)",
             Sub()
-                Using Cabecalho = Construir(Of frm_Orcamentos)(), Tela = Tela_Itens(Cabecalho)
+                Using Cabecalho = Tela_Teste.Desenhada(Of frm_Orcamentos)(), Tela = Tela_Itens(Cabecalho)
                     Campo("X_Metodo_Calculo_Margem").SetValue(Tela, True)
                     Dim Configuracoes = Campo("_configuracoesUsuario")
                     Configuracoes.SetValue(Tela, Activator.CreateInstance(Configuracoes.FieldType))

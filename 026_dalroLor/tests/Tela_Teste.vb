@@ -65,6 +65,17 @@ Friend Module Tela_Teste
         Return CType(GetType(frm_Principal).GetProperty("ErrorProvider", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(Principal), ErrorProvider)
     End Function
 
+    ''' <summary>
+    ''' A screen as its designer builds it (the Form, then its controls and their Handles), without its constructor's
+    ''' services and repositories, whose data context Mono no longer finds configured once a screen was built in this run.
+    ''' </summary>
+    Public Function Desenhada(Of T As Form)() As T
+        Dim Tela = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(T)), T)
+        GetType(Form).GetConstructor(Type.EmptyTypes).Invoke(Tela, Nothing)
+        GetType(T).GetMethod("InitializeComponent", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Tela, Nothing)
+        Return Tela
+    End Function
+
     ''' <summary>The program's My.Forms, which holds the default instance of each screen.</summary>
     Public Function Formularios() As Object
         Return GetType(frm_Principal).Assembly.GetType("dalroLor.My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Nothing)
