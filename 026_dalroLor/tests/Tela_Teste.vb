@@ -42,6 +42,10 @@ Friend Module Tela_Teste
         Linha.SetApartmentState(ApartmentState.STA)
         Linha.Start()
         Linha.Join()
+        ' Mono's finalizer thread was found running when the test host crashed now and then: what this run left
+        ' behind is finalized here, while no thread runs the program.
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
         If Falha IsNot Nothing Then Throw New Exception(Falha.Message, Falha)
         Return Mostradas
     End Function
