@@ -196,7 +196,7 @@ Partial Public Class frm_Ordem_Producao_Consumo
                     ' last row instead.
                     If CDbl(ed_Item.Text) > dgv_Detalhamento.RowCount Then
                         dgv_Detalhamento.Rows(dgv_Detalhamento.RowCount - 1).Selected = True
-                    Else
+                    ElseIf CInt(CDbl(ed_Item.Text) - 1) >= 0 Then
                         dgv_Detalhamento.Rows(CDbl(ed_Item.Text) - 1).Selected = True
                     End If
                 End If
