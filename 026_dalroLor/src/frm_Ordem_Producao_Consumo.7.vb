@@ -102,7 +102,7 @@ Partial Public Class frm_Ordem_Producao_Consumo
 
             ' The default warehouse code and description are taken only when the code is numeric.
             ' Otherwise both keep whatever they held before.
-            If IsNumeric(TbFiliais.Fields("CD_ALMOXARIFADO_PADRAO").Value) Then
+            If TbFiliais.RecordCount > 0 AndAlso IsNumeric(TbFiliais.Fields("CD_ALMOXARIFADO_PADRAO").Value) Then
 
                 Cod_Almoxarifado_Padrao = TbFiliais.Fields("CD_ALMOXARIFADO_PADRAO").Value
                 Ds_Almoxarifado_Padrao = TbFiliais.Fields("DS_ALMOXARIFADO_PADRAO").Value
@@ -303,7 +303,6 @@ Partial Public Class frm_Ordem_Producao_Consumo
                 ' ativação de atalhos exclusivos do formulário
             ElseIf e.KeyCode = Cd_InfoTab And e.Shift = 0 Then
                 e.Handled = False
-                Informacao_Tabelas(Me, "TBL_ORDEM_PRODUCAO_CONSUMO", "SEL_ORDEM_PRODUCAO_CONSUMO")
                 Informacao_Tabelas(Me, "TBL_ORDEM_PRODUCAO_CONSUMO", "SEL_ORDEM_PRODUCAO_CONSUMO")
             ElseIf e.KeyCode = Cd_Sair And e.Shift = 0 Then
                 e.Handled = False
