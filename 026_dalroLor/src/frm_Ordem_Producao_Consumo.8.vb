@@ -60,6 +60,7 @@ Partial Public Class frm_Ordem_Producao_Consumo
                         X_Select = String.Empty
                     End If
 
+                    Try
                     If .RecordCount = 0 Then
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Produto, "Nenhum Produto com este Código.", ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
@@ -106,7 +107,11 @@ Partial Public Class frm_Ordem_Producao_Consumo
                         End If
                     End If
 
-                    .Close()
+                    Finally
+                        If .State = 1 Then
+                            .Close()
+                        End If
+                    End Try
                     X_RecordSet = Nothing
                 End With
             Else
