@@ -448,6 +448,9 @@ Partial Public Class frm_Ordem_Producao_Consumo
             Call Atualiza_Item()
             Call Carrega_Totais_Itens()
 
+            Dim identificadorProduto As Integer
+            Integer.TryParse(txt_Produto.Text, identificadorProduto)
+
             Call Novo(2)
 
             ' Resetar campos de Item
@@ -456,9 +459,6 @@ Partial Public Class frm_Ordem_Producao_Consumo
             txt_NrQuantidade_Apontada.Text = ""
 
             txt_DescCampo = ""
-
-            Dim identificadorProduto As Integer
-            Integer.TryParse(txt_Produto.Text, identificadorProduto)
 
             ' Calcula quais lotes não podem ser selecionados
             If _loteServico.UsaControleLote(identificadorProduto) AndAlso _loteServico.ObterTipoBuscaLoteAutomatica() <> Mivorio.Empresarial.BD.Enumeradores.TipoBuscaAutomaticaLote.Nenhum Then
