@@ -45,7 +45,7 @@ Partial Public Class frm_Ordem_Producao_Controle_Lotes
 
     Private Sub dgv_Pesquisa_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgv_Pesquisa.CellClick
         ' Rotina que permite inteirar valores de dentro das opçoes do data grid 
-        If e.RowIndex >= 0 Then
+        If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 AndAlso dgv_Pesquisa.Rows(e.RowIndex).Cells(e.ColumnIndex).Value IsNot Nothing Then
             If dgv_Pesquisa.Rows(e.RowIndex).Cells(e.ColumnIndex).Value.ToString = "..." Then
                 ' This is reset before the search opens, so a result from an earlier search is not
                 ' reused. A cancelled search leaves the value at 0 and the lot unchanged.
@@ -113,7 +113,7 @@ Partial Public Class frm_Ordem_Producao_Controle_Lotes
     End Sub
 
     Private Sub dgv_Produtos_Consumir_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgv_Produtos_Consumir.CellClick
-        If e.RowIndex >= 0 AndAlso Trim(dgv_Produtos_Consumir.Rows(e.RowIndex).Cells(e.ColumnIndex).Value.ToString).Length > 0 Then
+        If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 AndAlso dgv_Produtos_Consumir.Rows(e.RowIndex).Cells(e.ColumnIndex).Value IsNot Nothing AndAlso Trim(dgv_Produtos_Consumir.Rows(e.RowIndex).Cells(e.ColumnIndex).Value.ToString).Length > 0 Then
             If dgv_Produtos_Consumir.Rows(e.RowIndex).Cells(e.ColumnIndex).Value.ToString = "..." Then
                 frm_Chamou = Me.Name
 
@@ -141,9 +141,6 @@ Partial Public Class frm_Ordem_Producao_Controle_Lotes
     ''' <para>2- Esse metodo e para atualizar os itens consumidos da ordem conforme a nova quantidade consumida apartir do lote;</para>
     ''' </summary>
     Private Sub AtualizarLoteItensOrdemProducao()
-        ' This runs before Transacao_Iniciar, so it is not part of the transaction opened below.
-        Call AtualizarLoteItensProduzidos()
-
         ' CD_ITEM is renumbered from 1 across every inserted line, not kept from the old rows. A
         ' consumed item split into three lots takes three consecutive numbers.
         Dim _countItem = 1
@@ -154,6 +151,9 @@ Partial Public Class frm_Ordem_Producao_Controle_Lotes
 
         Try
             Call Transacao_Iniciar(Me)
+
+            ' This runs inside the transaction, so a failure below also undoes these updates.
+            Call AtualizarLoteItensProduzidos()
 
             With _rst
                 .ActiveConnection = CnBanco
