@@ -141,7 +141,7 @@ Partial Public Class frm_Ordem_Producao_Controle_Lotes
 
             Sql = String.Empty
 
-            If rst.RecordCount > 0 Then
+            If rst.RecordCount > 0 AndAlso Not IsDBNull(rst.Fields("VL_CUSTO").Value) Then
 
                 BuscarValorCustoTotalApontado = rst.Fields("VL_CUSTO").Value
 
@@ -448,7 +448,7 @@ Partial Public Class frm_Ordem_Producao_Controle_Lotes
                                                           Replace(rst_Tabela.Fields("VL_CUSTO").Value, ",", ".") & ", " &
                                                           Convert.ToInt32(rst_Tabela.Fields("X_USADO_PRODUCAO").Value) & ", " &
                                                           IIf(IsDBNull(rst_Tabela.Fields("CD_TABELA").Value), "NULL", rst_Tabela.Fields("CD_TABELA").Value) & ", " &
-                                                          IIf(IsDBNull(rst_Tabela.Fields("DS_REGRA_TABELA").Value), "NULL", rst_Tabela.Fields("DS_REGRA_TABELA").Value) & ", " &
+                                                          IIf(IsDBNull(rst_Tabela.Fields("DS_REGRA_TABELA").Value), "NULL", "'" & Replace(Convert.ToString(rst_Tabela.Fields("DS_REGRA_TABELA").Value), "'", "''") & "'") & ", " &
                                                           IIf(IsDBNull(rst_Tabela.Fields("CD_ALMOXARIFADO").Value), "NULL", rst_Tabela.Fields("CD_ALMOXARIFADO").Value) &
                                                           ")")
 
