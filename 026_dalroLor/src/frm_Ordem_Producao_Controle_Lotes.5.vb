@@ -25,6 +25,7 @@ Partial Public Class frm_Ordem_Producao_Controle_Lotes
     ''' sheet, then opens the new order. All of this runs in one transaction.
     ''' </summary>
     Private Sub GerarOrdemProducaoOrigemOrcamento()
+        Dim RsOrc_PP As ADODB.Recordset = Nothing
         Try
             ' Nothing is written when the transaction cannot be started.
             If Transacao_Iniciar(Me) = False Then
@@ -85,7 +86,7 @@ Partial Public Class frm_Ordem_Producao_Controle_Lotes
             If IsNumeric(CD_ENTRADA) Then
 
                 'GERAR PRODUTOS PRODUZIDOS ORIGEM ORCAMENTO
-                Dim RsOrc_PP As New ADODB.Recordset
+                RsOrc_PP = New ADODB.Recordset
                 With RsOrc_PP
                     .ActiveConnection = CnBanco
                     .CursorLocation = 3
@@ -160,6 +161,7 @@ Partial Public Class frm_Ordem_Producao_Controle_Lotes
                         RsOrc_PP.MoveNext()
                     Loop
                 Else
+                    RsOrc_PP.Close()
                     Transacao_Cancelar(Me)
                     Exit Sub
                 End If
@@ -386,6 +388,9 @@ Partial Public Class frm_Ordem_Producao_Controle_Lotes
             Exit Sub
         Catch ex As Exception
             ' Any error before the commit undoes the order and all its rows.
+            If RsOrc_PP IsNot Nothing AndAlso RsOrc_PP.State = ObjectStateEnum.adStateOpen Then
+                RsOrc_PP.Close()
+            End If
             Transacao_Cancelar(Me)
             Trata_Erros(String.Format("{0}{1}Natureza do Evento: {2}", ex.Message, vbCrLf, MethodBase.GetCurrentMethod().Name), Me.Name, Nothing)
         End Try
