@@ -280,7 +280,7 @@ Partial Public Class frm_Ordem_Producao_Controle_Lotes
                                                             Application.DoEvents()
 
                                                             'GERAR LOTE DO CONSUMO IGUAL LOTE PRODUZIDO
-                                                            _Cod_Lote_Consumo = CStr(.Fields("CD_LOTE").Value)
+                                                            _Cod_Lote_Consumo = Convert.ToString(.Fields("CD_LOTE").Value)
 
                                                             If _Habilitou_Lote_Producao Then
                                                                 If IsNumeric(Rst3.Fields("CD_LOTE").Value) Then
@@ -388,9 +388,11 @@ Partial Public Class frm_Ordem_Producao_Controle_Lotes
                     ' LIMPA OBSERVAÇÕES DA OP DE ACORDO COM A CONFIGURAÇÃO PARAMETRIZADA NO PEDIDO
                     cnBanco.Execute("DISABLE TRIGGER TRG_TBL_ORDEM_PRODUCAO_REGATUALIZAR ON TBL_ORDEM_PRODUCAO")
 
-                    cnBanco.Execute("UPDATE DBO.TBL_ORDEM_PRODUCAO SET DS_OBS = NULL WHERE CD_PEDIDO = " & frm_Pedidos.lbl_Cod.Text)
-
-                    cnBanco.Execute("ENABLE TRIGGER TRG_TBL_ORDEM_PRODUCAO_REGATUALIZAR ON TBL_ORDEM_PRODUCAO")
+                    Try
+                        cnBanco.Execute("UPDATE DBO.TBL_ORDEM_PRODUCAO SET DS_OBS = NULL WHERE CD_PEDIDO = " & frm_Pedidos.lbl_Cod.Text)
+                    Finally
+                        cnBanco.Execute("ENABLE TRIGGER TRG_TBL_ORDEM_PRODUCAO_REGATUALIZAR ON TBL_ORDEM_PRODUCAO")
+                    End Try
                 End If
 
                 MsgBox(DS_MENSAGEM, MsgBoxStyle.Information, My.Application.Info.Title)
