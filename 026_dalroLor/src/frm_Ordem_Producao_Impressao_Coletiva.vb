@@ -85,10 +85,10 @@ Public Class frm_Ordem_Producao_Impressao_Coletiva
             ' AND " without checking whether it is the first.
             Texto_Pesquisa = "(CD_ENTRADA > 0)"
 
-            ' The range is added only when the final date parses. Clearing the initial date also
+            ' The range is added only when both dates parse. Clearing the initial date also
             ' clears the final one (see its Validating), which drops the date filter. BETWEEN
             ' includes both bounds.
-            If IsDate(txt_DtFinal_Entrada.Text) Then
+            If IsDate(txt_DtInicial_Entrada.Text) AndAlso IsDate(txt_DtFinal_Entrada.Text) Then
                 ' "yyyy-MM-dd" produces a day-month order that the database reads the same way
                 ' whatever the client's regional date setting.
                 Texto_Pesquisa = Texto_Pesquisa + " AND " + "(DT_ENTRADA BETWEEN " + "CONVERT(DATETIME, '" + Format(CDate(txt_DtInicial_Entrada.Text), "yyyy-MM-dd") + "', 102) AND CONVERT(DATETIME, '" + Format(CDate(txt_DtFinal_Entrada.Text), "yyyy-MM-dd") + "', 102)" + ")"
@@ -671,8 +671,8 @@ Public Class frm_Ordem_Producao_Impressao_Coletiva
 
             Else
 
-                ' Clearing the initial date also clears the final one. Carrega_Grid tests only the
-                ' final date, so this removes the date filter entirely.
+                ' Clearing the initial date also clears the final one. Carrega_Grid needs both
+                ' dates, so this removes the date filter entirely.
                 txt_DtFinal_Entrada.Text = ""
 
             End If
