@@ -401,7 +401,7 @@ Partial Public Class frm_Ordem_Producao_Produto_Produzido
 
                 ' The default warehouse is taken only when its code is numeric. The description is
                 ' read without that check.
-                If IsNumeric(.Fields("CD_ALMOXARIFADO_PADRAO").Value) = True Then
+                If .RecordCount > 0 AndAlso IsNumeric(.Fields("CD_ALMOXARIFADO_PADRAO").Value) = True Then
                     Cod_Almoxarifado_Padrao = .Fields("CD_ALMOXARIFADO_PADRAO").Value
                     Ds_Almoxarifado_Padrao = .Fields("DS_ALMOXARIFADO_PADRAO").Value
                 End If
