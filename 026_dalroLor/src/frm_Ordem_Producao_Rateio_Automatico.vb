@@ -69,8 +69,8 @@ Public Class frm_Ordem_Producao_Rateio_Automatico
             frm_Principal.st_Status.Text = "Aguarde... Limpando Tabelas Temporárias."
             Application.DoEvents()
 
-            CnBanco.Execute("DELETE FROM DBO.TMP_RATEIO_CUSTOS_OP")
-            CnBanco.Execute("DELETE FROM DBO.TMP_RATEIO_CUSTOS_OP_SELECIONADAS")
+            Executar_Consulta("DELETE FROM DBO.TMP_RATEIO_CUSTOS_OP WHERE CD_USUARIO = ?", CLng(Codigo_Usuario))
+            Executar_Consulta("DELETE FROM DBO.TMP_RATEIO_CUSTOS_OP_SELECIONADAS WHERE CD_USUARIO = ?", CLng(Codigo_Usuario))
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name,
@@ -513,9 +513,10 @@ Public Class frm_Ordem_Producao_Rateio_Automatico
             '================================================================================================================
             Ds_Ordens.Clear()
             '================================================================================================================
-            Sql = "SELECT * FROM DBO.TMP_RATEIO_CUSTOS_OP"
+            Sql = "SELECT * FROM DBO.TMP_RATEIO_CUSTOS_OP WHERE CD_USUARIO = ?"
             '================================================================================================================
             Dt_Adapter_Ordens = New OleDb.OleDbDataAdapter(Sql, CnBanco.ConnectionString)
+            Dt_Adapter_Ordens.SelectCommand.Parameters.AddWithValue("?", CLng(Codigo_Usuario))
             Dt_Adapter_Ordens.Fill(Ds_Ordens, "DBO.TMP_RATEIO_CUSTOS_OP")
             Bs_Ordens.DataSource = Ds_Ordens
             Bs_Ordens.DataMember = Ds_Ordens.Tables("DBO.TMP_RATEIO_CUSTOS_OP").TableName
@@ -545,9 +546,10 @@ Public Class frm_Ordem_Producao_Rateio_Automatico
             '================================================================================================================
             Ds_Ordens_Selecionadas.Clear()
             '================================================================================================================
-            Sql = "SELECT * FROM DBO.TMP_RATEIO_CUSTOS_OP_SELECIONADAS"
+            Sql = "SELECT * FROM DBO.TMP_RATEIO_CUSTOS_OP_SELECIONADAS WHERE CD_USUARIO = ?"
             '================================================================================================================
             Dt_Adapter_Ordens_Selecionadas = New OleDb.OleDbDataAdapter(Sql, CnBanco.ConnectionString)
+            Dt_Adapter_Ordens_Selecionadas.SelectCommand.Parameters.AddWithValue("?", CLng(Codigo_Usuario))
             Dt_Adapter_Ordens_Selecionadas.Fill(Ds_Ordens_Selecionadas, "DBO.TMP_RATEIO_CUSTOS_OP_SELECIONADAS")
             Bs_Ordens_Selecionadas.DataSource = Ds_Ordens_Selecionadas
             Bs_Ordens_Selecionadas.DataMember = Ds_Ordens_Selecionadas.Tables("DBO.TMP_RATEIO_CUSTOS_OP_SELECIONADAS").TableName
@@ -605,7 +607,7 @@ Public Class frm_Ordem_Producao_Rateio_Automatico
                     frm_Principal.st_Status.Text = "Aguarde... Limpando Ordens Selecionadas."
                     Application.DoEvents()
 
-                    CnBanco.Execute("DELETE FROM DBO.TMP_RATEIO_CUSTOS_OP_SELECIONADAS")
+                    Executar_Consulta("DELETE FROM DBO.TMP_RATEIO_CUSTOS_OP_SELECIONADAS WHERE CD_USUARIO = ?", CLng(Codigo_Usuario))
                     Carrega_Grid_Ordens_Selecionadas()
                 End If
             End If
@@ -613,7 +615,7 @@ Public Class frm_Ordem_Producao_Rateio_Automatico
             frm_Principal.st_Status.Text = "Aguarde... Limpando Tabela Temporária."
             Application.DoEvents()
 
-            CnBanco.Execute("DELETE FROM DBO.TMP_RATEIO_CUSTOS_OP")
+            Executar_Consulta("DELETE FROM DBO.TMP_RATEIO_CUSTOS_OP WHERE CD_USUARIO = ?", CLng(Codigo_Usuario))
 
             frm_Principal.st_Status.Text = "Aguarde... Gerando Notas a Ratear."
             Application.DoEvents()
@@ -639,8 +641,8 @@ Public Class frm_Ordem_Producao_Rateio_Automatico
             frm_Principal.st_Status.Text = "Aguarde... Limpando Tabelas Temporárias."
             Application.DoEvents()
 
-            CnBanco.Execute("DELETE FROM DBO.TMP_RATEIO_CUSTOS_OP")
-            CnBanco.Execute("DELETE FROM DBO.TMP_RATEIO_CUSTOS_OP_SELECIONADAS")
+            Executar_Consulta("DELETE FROM DBO.TMP_RATEIO_CUSTOS_OP WHERE CD_USUARIO = ?", CLng(Codigo_Usuario))
+            Executar_Consulta("DELETE FROM DBO.TMP_RATEIO_CUSTOS_OP_SELECIONADAS WHERE CD_USUARIO = ?", CLng(Codigo_Usuario))
             Carrega_Grid_Ordens()
             Carrega_Grid_Ordens_Selecionadas()
             Type_Cast(Me)
@@ -901,6 +903,7 @@ Public Class frm_Ordem_Producao_Rateio_Automatico
 
             Next
             Loading_Fim(False)
+            Executar_Consulta("DELETE FROM DBO.TMP_RATEIO_CUSTOS_OP_SELECIONADAS WHERE CD_USUARIO = ?", CLng(Codigo_Usuario))
             Ds_Ordens_Selecionadas.Clear()
             Bs_Ordens_Selecionadas.DataSource = Ds_Ordens_Selecionadas
             dgv_Ordens_Selecionadas.DataSource = Bs_Ordens_Selecionadas
