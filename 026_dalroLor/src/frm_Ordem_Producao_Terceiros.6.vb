@@ -77,6 +77,8 @@ Partial Public Class frm_Ordem_Producao_Terceiros
                 ' transaction starts, so no second one is generated.
                 If .RecordCount > 0 Then
                     MsgBox("Atenção! Ordem de Serviço já Gerada com essa Ordem de Produção!" & vbNewLine & "Código do Lançamento da Ordem de Serviço: " & .Fields("CD_ORDEM").Value, vbExclamation, My.Application.Info.Title)
+                    .Close()
+                    frm_Principal.st_Status.Text = "Pronto."
                     Exit Sub
                 End If
                 .Close()
@@ -275,9 +277,9 @@ Partial Public Class frm_Ordem_Producao_Terceiros
 
     Private Sub btn_Consulta_Estoque_Consumidos_Click(sender As Object, e As EventArgs)
         Try
+            If Not IsNumeric(Me.lbl_Cod.Text) Then Exit Sub
             frm_Principal.st_Status.Text = "Aguarde... Verificando se existe Consumo Gerado."
             Application.DoEvents()
-            If Not IsNumeric(txt_Codigo.Text) Then Exit Sub
             ' The temporary table is built only when consumption rows exist.
             If Busca_Count("TBL_ORDEM_PRODUCAO_TERCEIROS_CONSUMO", "CD_ENTRADA = " + Me.lbl_Cod.Text) > 0 Then
                 Call Carregar_Estoque_Ordem_Producao_TMP()
@@ -339,7 +341,7 @@ Partial Public Class frm_Ordem_Producao_Terceiros
                             STS = String.Empty
                             With Rst_Estoque
                                 .AddNew()
-                                .Fields("CD_USUARIO").Value = Rst.Fields("CD_USUARIO").Value
+                                .Fields("CD_USUARIO").Value = Codigo_Usuario
                                 .Fields("CD_EMPRESA").Value = Codigo_Empresa
                                 .Fields("CD_FILIAL").Value = Codigo_Filial
                                 .Fields("CD_ENTRADA").Value = Rst.Fields("CD_ENTRADA").Value
