@@ -35,6 +35,10 @@ Partial Public Class frm_Ordem_Producao_Terceiros
 #Region "Atualizar_Produto_Consumo"
 
     Private Sub Atualizar_Produto_Consumo()
+        Dim Em_Transacao As Boolean = False
+        Dim Rs_Consumo_Ft_Ja_Existe As Recordset = Nothing
+        Dim Rs_Produto_Produzido As Recordset = Nothing
+        Dim Ft_Consumo_Qtd As Recordset = Nothing
         Try
             Dim SQL As String = String.Empty
             Dim CD_MATERIAL As Integer = 0
@@ -46,7 +50,7 @@ Partial Public Class frm_Ordem_Producao_Terceiros
             frm_Principal.st_Status.Text = "Aguarde... Verificando se Existe Consumo Anterior."
             Application.DoEvents()
 
-            Dim Rs_Consumo_Ft_Ja_Existe = New Recordset
+            Rs_Consumo_Ft_Ja_Existe = New Recordset
             With Rs_Consumo_Ft_Ja_Existe
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
@@ -60,6 +64,9 @@ Partial Public Class frm_Ordem_Producao_Terceiros
                             SQL)
 
             SQL = String.Empty
+
+            ConexaoBd.CnBanco.BeginTrans()
+            Em_Transacao = True
 
             If Rs_Consumo_Ft_Ja_Existe.RecordCount > 0 Then
                 While Not Rs_Consumo_Ft_Ja_Existe.EOF
@@ -77,7 +84,7 @@ Partial Public Class frm_Ordem_Producao_Terceiros
             frm_Principal.st_Status.Text = "Aguarde... Verificando Produtos a Serem Produzidos."
             Application.DoEvents()
 
-            Dim Rs_Produto_Produzido = New Recordset
+            Rs_Produto_Produzido = New Recordset
             With Rs_Produto_Produzido
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
@@ -100,7 +107,7 @@ Partial Public Class frm_Ordem_Producao_Terceiros
                     NR_QUANTIDADE = Rs_Produto_Produzido("NR_QUANTIDADE_PRODUZIDA").Value
                     VL_CUSTO_MEDIO = IIf(IsNumeric(Rs_Produto_Produzido("CD_LOTE").Value), Rs_Produto_Produzido("CD_LOTE").Value, "NULL")
 
-                    Dim Ft_Consumo_Qtd = New Recordset
+                    Ft_Consumo_Qtd = New Recordset
                     With Ft_Consumo_Qtd
                         .ActiveConnection = ConexaoBd.CnBanco
                         .CursorLocation = CursorLocationEnum.adUseClient
@@ -147,7 +154,7 @@ Partial Public Class frm_Ordem_Producao_Terceiros
                             If Not CBool(Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "X_SERVICO", "TBL_MATERIAIS", " CD_MATERIAL = " & Ft_Consumo_Qtd("CD_MATERIAL_FICHA_TECNICA").Value)) Then
                                 Verifica_Estoque_Material_Sem_Natureza(Ft_Consumo_Qtd("CD_MATERIAL_FICHA_TECNICA").Value,
                                                                        Codigo_Filial,
-                                                                       CDbl(Ft_Consumo_Qtd("NR_QUANTIDADE").Value * NR_QUANTIDADE),
+                                                                       CDbl(NR_QUANTIDADE_FT_QTDADE_PRODUZIDA * NR_QUANTIDADE),
                                                                        VL_CUSTO_MEDIO)
                             End If
 
@@ -202,8 +209,15 @@ Partial Public Class frm_Ordem_Producao_Terceiros
                     Rs_Produto_Produzido.MoveNext()
                 End While
 
+                ConexaoBd.CnBanco.CommitTrans()
+                Em_Transacao = False
                 MsgBox("Produtos de Consumo Atualizados Com Sucesso!")
                 frm_Principal.st_Status.Text = "Pronto."
+            End If
+
+            If Em_Transacao Then
+                ConexaoBd.CnBanco.CommitTrans()
+                Em_Transacao = False
             End If
 
             Rs_Produto_Produzido.Close()
@@ -211,6 +225,10 @@ Partial Public Class frm_Ordem_Producao_Terceiros
             Rs_Produto_Produzido = Nothing
 
         Catch ex As Exception
+            If Ft_Consumo_Qtd IsNot Nothing AndAlso Ft_Consumo_Qtd.State = ObjectStateEnum.adStateOpen Then Ft_Consumo_Qtd.Close()
+            If Rs_Produto_Produzido IsNot Nothing AndAlso Rs_Produto_Produzido.State = ObjectStateEnum.adStateOpen Then Rs_Produto_Produzido.Close()
+            If Rs_Consumo_Ft_Ja_Existe IsNot Nothing AndAlso Rs_Consumo_Ft_Ja_Existe.State = ObjectStateEnum.adStateOpen Then Rs_Consumo_Ft_Ja_Existe.Close()
+            If Em_Transacao Then ConexaoBd.CnBanco.RollbackTrans()
             Call Trata_Erros(ex.Message & ControlChars.CrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name)
         End Try
     End Sub
