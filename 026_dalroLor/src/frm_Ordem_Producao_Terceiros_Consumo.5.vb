@@ -5,6 +5,7 @@ Partial Public Class frm_Ordem_Producao_Terceiros_Consumo
     Inherits System.Windows.Forms.Form
 
     Private Sub txt_Produto_Substituto_Validating(sender As Object, e As CancelEventArgs) Handles txt_Produto_Substituto.Validating
+        Dim Rst As Recordset = Nothing
         Try
 
             If txt_Produto_Substituto.Text = "" Then
@@ -31,7 +32,7 @@ Partial Public Class frm_Ordem_Producao_Terceiros_Consumo
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Material."
                 System.Windows.Forms.Application.DoEvents()
 
-                Dim Rst As Recordset = New RecordsetClass
+                Rst = New RecordsetClass
                 Dim Sql As String
 
                 With Rst
@@ -85,6 +86,11 @@ Partial Public Class frm_Ordem_Producao_Terceiros_Consumo
             End If
 
         Catch ex As Exception
+
+            If Rst IsNot Nothing AndAlso Rst.State = 1 Then
+                Rst.Close()
+            End If
+            e.Cancel = True
 
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
 
