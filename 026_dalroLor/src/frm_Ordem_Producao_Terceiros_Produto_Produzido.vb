@@ -2001,6 +2001,8 @@ Public Class frm_Ordem_Producao_Terceiros_Produto_Produzido
                 Codigo_Pesquisado = CLng(dgv_Detalhamento.CurrentRow.Cells.Item("CD_ITEM").Value)
                 Linha_Atual = dgv_Detalhamento.CurrentRow.Index
 
+                ReDim Me.Vetor_Dados_Anterior(0)
+
                 Call Localizar()
 
             End If
