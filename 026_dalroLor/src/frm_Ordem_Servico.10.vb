@@ -120,6 +120,7 @@ Partial Public Class frm_Ordem_Servico
                     MsgBox("Atenção! Requisição já Gerada com essa Ordem de Serviço!" & vbNewLine &
                            "Código do Lançamento da Requisição: " & .Fields("CD_REQUISICAO").Value,
                            vbExclamation, My.Application.Info.Title)
+                    .Close()
                     Exit Sub
                 End If
                 .Close()
