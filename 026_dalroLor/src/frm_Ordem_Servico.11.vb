@@ -497,13 +497,6 @@ Partial Public Class frm_Ordem_Servico
 
             Codigo_Pesquisado = lbl_Cod.Text
 
-            If utilizaPlacaKmObsOS Then
-
-                Dim observacao = Replace(Funcoes.BuscarPlacaKmOrdemServico(lbl_Cod.Text), "'", "''")
-
-                CnBanco.Execute($"UPDATE TBL_PEDIDOS SET DS_OBS = '{observacao}' WHERE CD_ORCAMENTO = {Cod_Pedido_Gerado}")
-            End If
-
             Call Localizar()
 
 
