@@ -175,7 +175,11 @@ Partial Public Class frm_Ordem_Servico
                     Ssql = "SELECT DS_ENTIDADE FROM DBO.TBL_ENTIDADES WHERE (CD_ENTIDADE = " & txt_Vendedor_Indicador_Venda.Text & ")"
                     Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst_Vendedor_Indicador, Ssql)
                     Ssql = String.Empty
-                    lbl_Vendedor_Indicador_Venda.Text = Rst_Vendedor_Indicador.Fields("DS_ENTIDADE").Value
+                    If Rst_Vendedor_Indicador.RecordCount > 0 Then
+                        lbl_Vendedor_Indicador_Venda.Text = Rst_Vendedor_Indicador.Fields("DS_ENTIDADE").Value
+                    Else
+                        lbl_Vendedor_Indicador_Venda.Text = ""
+                    End If
                     Rst_Vendedor_Indicador.Close()
                     Rst_Vendedor_Indicador = Nothing
                 Else
@@ -190,6 +194,7 @@ Partial Public Class frm_Ordem_Servico
             ' defaults can still overwrite what it sets.
             Busca_Forma_Carteira_Padrao()
 
+            Rst.Close()
             Rst = Nothing
             Dim Ds_Cliente As DataSet = New DataSet
 
@@ -218,6 +223,7 @@ Partial Public Class frm_Ordem_Servico
                     If IsNumeric(Ds_Cliente.Tables(0).Rows(0).Item("CD_MOEDA").ToString) Then
                         txt_Moeda.Text = Ds_Cliente.Tables(0).Rows(0).Item("CD_MOEDA").ToString
                         lbl_Moeda.Text = Ds_Cliente.Tables(0).Rows(0).Item("DS_MOEDA").ToString
+                        Get_Cotacao_Moeda()
                     End If
 
                     If IsNumeric(Ds_Cliente.Tables(0).Rows(0).Item("CD_TABELA_PRECO").ToString) Then
