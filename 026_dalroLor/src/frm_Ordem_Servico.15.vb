@@ -21,14 +21,15 @@ Partial Public Class frm_Ordem_Servico
     'Busca CME do serviço na empresa, no produto ou no subgrupo
     Private Sub Busca_Natureza(ByVal Cod_Servico As Long, ByRef Cod_CME As String, ByRef Ds_CME As String)
 
+        Dim rsCme = New Recordset
+        Dim rsCme_Padrao As Recordset = Nothing
+        Dim rsCme_Produto As Recordset = Nothing
+
         Try
 
             If Not IsNumeric(Cod_Servico) Then Exit Sub
 
             Dim strSql As String = ""
-            Dim rsCme = New Recordset
-            Dim rsCme_Padrao As Recordset
-            Dim rsCme_Produto As Recordset
 
             With rsCme
                 .ActiveConnection = ConexaoBd.CnBanco
@@ -87,6 +88,7 @@ Partial Public Class frm_Ordem_Servico
 
             End If
 
+            If rsCme.State = ObjectStateEnum.adStateOpen Then rsCme.Close()
             rsCme = Nothing
 
             rsCme_Padrao = New Recordset
@@ -137,6 +139,7 @@ Partial Public Class frm_Ordem_Servico
 
             End If
 
+            If rsCme_Padrao.State = ObjectStateEnum.adStateOpen Then rsCme_Padrao.Close()
             rsCme_Padrao = Nothing
 
             rsCme_Produto = New Recordset
@@ -192,6 +195,7 @@ Partial Public Class frm_Ordem_Servico
 
             ' If no level gives a numeric code, Cod_CME and Ds_CME keep the values the caller
             ' passed in.
+            If rsCme_Produto.State = ObjectStateEnum.adStateOpen Then rsCme_Produto.Close()
             rsCme_Produto = Nothing
 
         Catch ex As Exception
@@ -199,6 +203,12 @@ Partial Public Class frm_Ordem_Servico
             ' Errors are reported and not rethrown. If the description lookup fails, Cod_CME may
             ' already hold the new code while Ds_CME keeps its old value.
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+
+        Finally
+
+            If rsCme IsNot Nothing AndAlso rsCme.State = ObjectStateEnum.adStateOpen Then rsCme.Close()
+            If rsCme_Padrao IsNot Nothing AndAlso rsCme_Padrao.State = ObjectStateEnum.adStateOpen Then rsCme_Padrao.Close()
+            If rsCme_Produto IsNot Nothing AndAlso rsCme_Produto.State = ObjectStateEnum.adStateOpen Then rsCme_Produto.Close()
 
         End Try
 
