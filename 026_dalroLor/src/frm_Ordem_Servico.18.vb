@@ -249,7 +249,7 @@ Inicio:
                                                 Texto_Sql_Literal(_Rs.Fields("DS_UNIDADE").Value) & "', " & _
                                                 Replace(CDbl(Cd_Custo_Consumo), ",", ".") & ", " & _
                                                 Replace(CDbl(NR_QUANTIDADE), ",", ".") & ", " & _
-                                                Replace(CDbl(Cd_Custo_Consumo), ",", ".") & ", " & _
+                                                Replace(CDbl(Cd_Custo_Consumo * NR_QUANTIDADE), ",", ".") & ", " & _
                                                 Replace(CDbl(NR_QUANTIDADE), ",", ".") & ", " & _
                                                 Replace(CDbl(Cd_Custo_Consumo * NR_QUANTIDADE), ",", ".") & ")")
                                 '*****************************************************************************
@@ -302,7 +302,7 @@ Inicio:
                                                 Texto_Sql_Literal(_Rs.Fields("DS_UNIDADE").Value) & "', " & _
                                                 Replace(CDbl(Cd_Custo_Consumo), ",", ".") & ", " & _
                                                 Replace(CDbl(NR_QUANTIDADE), ",", ".") & ", " & _
-                                                Replace(CDbl(Cd_Custo_Consumo), ",", ".") & ", " & _
+                                                Replace(CDbl(Cd_Custo_Consumo * NR_QUANTIDADE), ",", ".") & ", " & _
                                                 Replace(CDbl(NR_QUANTIDADE), ",", ".") & ", " & _
                                                 Replace(CDbl(Cd_Custo_Consumo * NR_QUANTIDADE), ",", ".") & ")")
                                 '*****************************************************************************
@@ -457,7 +457,11 @@ Inicio:
                                             frm_Principal.st_Status.Text = "Aguarde... Buscando Custo Médio do Produto - " & rs_Ficha_Tecnica.Fields("CD_MATERIAL_FICHA_TECNICA").Value
                                             Application.DoEvents()
 
-                                            Vl_Custo_Medio = Replace(Busca_CustoMedio(rs_Ficha_Tecnica.Fields("CD_MATERIAL_FICHA_TECNICA").Value, Codigo_Filial), ",", ".")
+                                            Vl_Custo_Medio = Busca_CustoMedio(rs_Ficha_Tecnica.Fields("CD_MATERIAL_FICHA_TECNICA").Value, Codigo_Filial)
+
+                                            If Not IsNumeric(Vl_Custo_Medio) Then
+                                                Vl_Custo_Medio = "0"
+                                            End If
 
                                             '*****************************************************************************
                                             '* Inclui Ordem Producao Consumo                                             *
@@ -467,7 +471,7 @@ Inicio:
                                             Dim Cd_Almoxarifado_OP As String = ""
 
                                             If X_Usa_Controle_Almoxarifado Then
-                                                Cd_Almoxarifado_OP = rs_Ficha_Tecnica.Fields("CD_ALMOXARIFADO").Value
+                                                Cd_Almoxarifado_OP = rs_Ficha_Tecnica.Fields("CD_ALMOXARIFADO").Value.ToString
                                             End If
 
                                             frm_Principal.st_Status.Text = "Aguarde... Importando Produto - " & rs_Ficha_Tecnica.Fields("CD_MATERIAL_FICHA_TECNICA").Value
