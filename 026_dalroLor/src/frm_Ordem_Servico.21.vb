@@ -102,9 +102,8 @@ Partial Public Class frm_Ordem_Servico
                         ' titles of this customer with a remaining balance.
                         If X_Exibir_Pendecia_Financeira Then Get_Pendencias_Cliente(txt_FrPagto.Text, "DT_VENCIMENTO", "SEL_FINANCEIRO_TITULOS_ARECEBER_PESQUISA", txt_Cliente.Text, "CD_CLIENTE = " & txt_Cliente.Text & " AND VL_SALDO > 0", True, True, txt_Status_Situacao.Text)
 
-                        ' Only this branch captures a currency code. After the search-window path,
-                        ' MoedaCodigo stays DBNull, so the block below clears the currency fields
-                        ' even when a numeric code was chosen.
+                        ' The currency code captured here, or after the search-window path, feeds
+                        ' the currency block below.
                         MoedaCodigo = .Fields("CD_MOEDA").Value
 
                     End If
@@ -145,6 +144,10 @@ Partial Public Class frm_Ordem_Servico
                     VerificaSaldoAdiantamento(txt_Cliente.Text)
 
                     If X_Exibir_Pendecia_Financeira Then Get_Pendencias_Cliente(txt_FrPagto.Text, "DT_VENCIMENTO", "SEL_FINANCEIRO_TITULOS_ARECEBER_PESQUISA", txt_Cliente.Text, "CD_CLIENTE = " & txt_Cliente.Text & " AND VL_SALDO > 0", True, True, txt_Status_Situacao.Text)
+
+                    Dim RstMoeda As ADODB.Recordset = Executar_Consulta("SELECT CD_MOEDA FROM DBO.SEL_CLIENTES WHERE CD_ENTIDADE = ?", CLng(txt_Cliente.Text))
+                    If Not RstMoeda.EOF Then MoedaCodigo = RstMoeda.Fields("CD_MOEDA").Value
+                    RstMoeda.Close()
 
                 End If
 
