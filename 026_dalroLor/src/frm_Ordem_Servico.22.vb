@@ -118,6 +118,7 @@ Partial Public Class frm_Ordem_Servico
                     .Close()
                 End With
                 Rst_PesqLinkado = Nothing
+                frm_Principal.st_Status.Text = "Pronto."
             Else
                 lbl_Marca.Text = ""
                 Provider_Erro(frm_Principal.ErrorProvider, txt_Marca, "", ErrorIconAlignment.MiddleLeft)
@@ -180,6 +181,7 @@ Partial Public Class frm_Ordem_Servico
                     .Close()
                 End With
                 Rst_PesqLinkado = Nothing
+                frm_Principal.st_Status.Text = "Pronto."
             Else
                 lbl_Modelo.Text = ""
                 Provider_Erro(frm_Principal.ErrorProvider, txt_Modelo, "", ErrorIconAlignment.MiddleLeft)
