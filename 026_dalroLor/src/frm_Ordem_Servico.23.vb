@@ -552,7 +552,7 @@ Partial Public Class frm_Ordem_Servico
                 Exit Sub
             End If
 
-            txt_PrDesconto.Text = (CDbl(txt_VlDesconto.Text) / CDbl(ed_VlTotalNF.Text)) * 100
+            txt_PrDesconto.Text = If(CDbl(ed_VlTotalNF.Text) = 0, 0.0, (CDbl(txt_VlDesconto.Text) / CDbl(ed_VlTotalNF.Text)) * 100)
             txt_DescCampo = txt_PrDesconto.Text
 
             Formata_Campos()
