@@ -182,6 +182,8 @@ Partial Public Class frm_Ordem_Servico
                 Rst_Saida_Itens = Nothing
                 Sql_Saida_Itens = Nothing
 
+                Dim X_Cod_CME_Doc As String = X_Cod_CME
+                Dim X_Nome_CME_Doc As String = X_Nome_CME
                 Dim Rst_Importar_Itens As New ADODB.Recordset
                 Dim Rst_Material_CME As New ADODB.Recordset
                 Rst_Material_CME.ActiveConnection = ConexaoBd.CnBanco
@@ -206,6 +208,8 @@ Partial Public Class frm_Ordem_Servico
                         Dim X_Aliquota_Funrural As String
 
                         If Rst_Importar_Itens.Fields("X_SERVICO").Value = False Then
+                            X_Cod_CME = X_Cod_CME_Doc
+                            X_Nome_CME = X_Nome_CME_Doc
                             If Not IsNumeric(X_Cod_CME) Then
                                 X_Cod_CME = Busca_Campo_Tabela(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "CD_CME", "TMP_IMPORTAR_LANCAMENTOS", "CD_MATERIAL = " & Rst_Importar_Itens.Fields("CD_MATERIAL").Value & " AND CD_IMPORTACAO = " & Sql_Importar_Itens.Fields("CD_IMPORTACAO").Value & " AND CD_ITEM = " & Rst_Importar_Itens.Fields("CD_ITEM").Value & " AND CD_USUARIO = " & Codigo_Usuario)
                                 X_Nome_CME = Busca_Campo_Tabela(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "DS_CME", "TMP_IMPORTAR_LANCAMENTOS", "CD_MATERIAL = " & Rst_Importar_Itens.Fields("CD_MATERIAL").Value & " AND CD_IMPORTACAO = " & Sql_Importar_Itens.Fields("CD_IMPORTACAO").Value & " AND CD_ITEM = " & Rst_Importar_Itens.Fields("CD_ITEM").Value & " AND CD_USUARIO = " & Codigo_Usuario)
@@ -386,9 +390,9 @@ Partial Public Class frm_Ordem_Servico
             CnBanco.Execute("EXEC SP_TOTAL_NOTAS_EMITIDAS " & X_Cod_Identity)
 
 
-            CnBanco.Execute($"EXEC SP_RATEIO_CUSTO_NOTAS_EMITIDAS {Variaveis.Codigo_Pesquisado}, -1 ")
+            CnBanco.Execute($"EXEC SP_RATEIO_CUSTO_NOTAS_EMITIDAS {X_Cod_Identity}, -1 ")
 
-            CnBanco.Execute("EXEC SP_TOTAL_NOTAS_EMITIDAS " & Variaveis.Codigo_Pesquisado)
+            CnBanco.Execute("EXEC SP_TOTAL_NOTAS_EMITIDAS " & X_Cod_Identity)
 
             Loading_Fim()
 
