@@ -101,6 +101,7 @@ Partial Public Class frm_Ordem_Servico
             If IsNumeric(cdOrdem) Then
                 MsgBox("Ordem de Serviço já Lançada no Lançamento de Outras Notas Nr: " & cdOrdem, vbExclamation, My.Application.Info.Title)
                 Call Loading_Fim(False)
+                Exit Sub
             End If
 
             If MsgBox("Confirma Gerar Nota Fiscal de Devolução da Ordem de Serviço Nr: " & lbl_Cod.Text & "?", vbApplicationModal + vbDefaultButton2 + vbQuestion + vbYesNo, My.Application.Info.Title) = vbNo Then
@@ -128,6 +129,7 @@ Partial Public Class frm_Ordem_Servico
 
                 MsgBox("Nenhum Produto foi Informado na Ordem de Serviço Atual!" & vbCrLf & "Impossível Gerar Nota Fiscal.", vbExclamation, My.Application.Info.Title)
 
+                Call Loading_Fim(False)
                 Exit Sub
 
             End If
@@ -409,9 +411,9 @@ Partial Public Class frm_Ordem_Servico
                             Else
                                 frm_Principal.st_Status.Text = "Aguarde... Gravando Itens."
                                 Application.DoEvents()
-                                CnBanco.Execute("INSERT INTO DBO.TBL_NOTAS_EMITIDAS_ITENS (CD_NOTA,                CD_ITEM,         CD_VENDEDOR,              CD_MATERIAL,     CD_USUARIO,             CD_USUARIOAT,           CD_CME,           DS_CME,      CD_TIPO_EMBALAGEM, CD_LOTE, NR_QUANTIDADE,     AL_ICMS,                                             AL_PIS,                          AL_COFINS,                                     Al_ICMS_SUBST,                                     AL_MARGEM_SUBST,                                 PR_REDUCAO, AL_IPI, VL_UNITARIO, VL_TOTAL, DS_MATERIAL, VL_DESCONTO_ITEM, PR_DESCONTO, DS_UNIDADE, PR_COMISSAO, DT_ATUALIZACAO)" & _
-                                                   "SELECT                                " & Num_Nota & ", " & Ite_Venda & ", " & txt_Vendedor.Text & ", CD_MATERIAL, " & Codigo_Usuario & ", " & Codigo_Usuario & ", " & Cd_CME & ", '" & Replace(DS_CME, "'", "''") & "', CD_TIPO_EMBALAGEM, CD_LOTE, NR_QUANTIDADE, " & Replace(CDbl(AL_ICMS), ",", ".") & ", " & Replace(CDbl(Al_PIS), ",", ".") & " , " & Replace(CDbl(Al_COFINS), ",", ".") & " ,  " & Replace(CDbl(Aliquota_Interna), ",", ".") & ", " & Replace(CDbl(Aliquota_ST), ",", ".") & ", PR_REDUCAO, AL_IPI, VL_UNITARIO, VL_TOTAL, DS_MATERIAL, VL_DESCONTO,      PR_DESCONTO, DS_UNIDADE, PR_COMISSAO, GETDATE() " & _
-                                                   "FROM DBO.TMP_IMPORTAR_LANCAMENTOS WHERE CD_USUARIO = " & Codigo_Usuario & " AND CD_ITEM = " & RstItens.Fields("CD_ITEM").Value)
+                                Executar_Consulta("INSERT INTO DBO.TBL_NOTAS_EMITIDAS_ITENS (CD_NOTA,                CD_ITEM,         CD_VENDEDOR,              CD_MATERIAL,     CD_USUARIO,             CD_USUARIOAT,           CD_CME,           DS_CME,      CD_TIPO_EMBALAGEM, CD_LOTE, NR_QUANTIDADE,     AL_ICMS,                                             AL_PIS,                          AL_COFINS,                                     Al_ICMS_SUBST,                                     AL_MARGEM_SUBST,                                 PR_REDUCAO, AL_IPI, VL_UNITARIO, VL_TOTAL, DS_MATERIAL, VL_DESCONTO_ITEM, PR_DESCONTO, DS_UNIDADE, PR_COMISSAO, DT_ATUALIZACAO)" & _
+                                                   "SELECT                                " & Num_Nota & ", " & Ite_Venda & ", " & txt_Vendedor.Text & ", CD_MATERIAL, " & Codigo_Usuario & ", " & Codigo_Usuario & ", " & Cd_CME & ", '" & Replace(DS_CME, "'", "''") & "', CD_TIPO_EMBALAGEM, CD_LOTE, NR_QUANTIDADE, " & Replace(CDbl(AL_ICMS), ",", ".") & ", " & Replace(CDbl(Al_PIS), ",", ".") & " , " & Replace(CDbl(Al_COFINS), ",", ".") & " ,  " & Replace(CDbl(Aliquota_Interna), ",", ".") & ", " & Replace(CDbl(Aliquota_ST), ",", ".") & ", ?, AL_IPI, VL_UNITARIO, VL_TOTAL, DS_MATERIAL, VL_DESCONTO,      PR_DESCONTO, DS_UNIDADE, PR_COMISSAO, GETDATE() " & _
+                                                   "FROM DBO.TMP_IMPORTAR_LANCAMENTOS WHERE CD_USUARIO = " & Codigo_Usuario & " AND CD_ITEM = " & RstItens.Fields("CD_ITEM").Value, CDbl(PR_Reducao))
                             End If
 
 
@@ -483,9 +485,9 @@ Partial Public Class frm_Ordem_Servico
 
             CnBanco.Execute("EXEC SP_TOTAL_NOTAS_EMITIDAS " & Num_Nota)
 
-            CnBanco.Execute(String.Format("EXEC SP_RATEIO_CUSTO_NOTAS_EMITIDAS {0}, -1 ", Codigo_Pesquisado))
+            CnBanco.Execute(String.Format("EXEC SP_RATEIO_CUSTO_NOTAS_EMITIDAS {0}, -1 ", Num_Nota))
 
-            CnBanco.Execute("EXEC SP_TOTAL_NOTAS_EMITIDAS " & Codigo_Pesquisado)
+            CnBanco.Execute("EXEC SP_TOTAL_NOTAS_EMITIDAS " & Num_Nota)
 
 
             Call Loading_Fim(False)
