@@ -116,17 +116,20 @@ Partial Public Class frm_Ordem_Servico
                     ' Zero rows means the code is not in the country table. Setting e.Cancel keeps
                     ' focus in this box until the user types a known code or changes it to
                     ' non-numeric text.
-                    If .RecordCount = 0 Then
-                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Pais_De_Orgiem, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
-                        e.Cancel = True
-                    Else
-                        ' Only the first matching row is read. A NULL DS_PAIS cannot convert to
-                        ' String, so it ends in the Catch with Cancel still False.
-                        lbl_Pais_De_Orgiem.Text = .Fields("DS_PAIS").Value
-                        ' This clears any earlier "not found" icon on this box.
-                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Pais_De_Orgiem, "", ErrorIconAlignment.MiddleLeft)
-                    End If
-                    .Close()
+                    Try
+                        If .RecordCount = 0 Then
+                            Call Provider_Erro(frm_Principal.ErrorProvider, txt_Pais_De_Orgiem, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
+                            e.Cancel = True
+                        Else
+                            ' Only the first matching row is read. A NULL DS_PAIS cannot convert to
+                            ' String, so it ends in the Catch with Cancel still False.
+                            lbl_Pais_De_Orgiem.Text = .Fields("DS_PAIS").Value
+                            ' This clears any earlier "not found" icon on this box.
+                            Call Provider_Erro(frm_Principal.ErrorProvider, txt_Pais_De_Orgiem, "", ErrorIconAlignment.MiddleLeft)
+                        End If
+                    Finally
+                        If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
+                    End Try
                     Rst_Pequisa = Nothing
                 End With
             Else
@@ -207,14 +210,17 @@ Partial Public Class frm_Ordem_Servico
                                          sSql)
                     sSql = String.Empty
                     ' An unknown destination code keeps focus here through e.Cancel.
-                    If .RecordCount = 0 Then
-                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Pais_De_Destino, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
-                        e.Cancel = True
-                    Else
-                        lbl_Pais_De_Destino.Text = .Fields("DS_PAIS").Value
-                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Pais_De_Destino, "", ErrorIconAlignment.MiddleLeft)
-                    End If
-                    .Close()
+                    Try
+                        If .RecordCount = 0 Then
+                            Call Provider_Erro(frm_Principal.ErrorProvider, txt_Pais_De_Destino, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
+                            e.Cancel = True
+                        Else
+                            lbl_Pais_De_Destino.Text = .Fields("DS_PAIS").Value
+                            Call Provider_Erro(frm_Principal.ErrorProvider, txt_Pais_De_Destino, "", ErrorIconAlignment.MiddleLeft)
+                        End If
+                    Finally
+                        If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
+                    End Try
                     Rst_Pequisa = Nothing
                 End With
             Else
@@ -511,15 +517,18 @@ Partial Public Class frm_Ordem_Servico
                     sSql = String.Empty
                     ' An unknown cargo-origin code shows the icon and holds focus through
                     ' e.Cancel.
-                    If .RecordCount = 0 Then
-                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Pais_Origem_Carga, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
-                        e.Cancel = True
-                    Else
-                        ' Only the first row's DS_PAIS is used. A NULL value ends in the Catch.
-                        lbl_Pais_Origem_Carga.Text = .Fields("DS_PAIS").Value
-                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Pais_Origem_Carga, "", ErrorIconAlignment.MiddleLeft)
-                    End If
-                    .Close()
+                    Try
+                        If .RecordCount = 0 Then
+                            Call Provider_Erro(frm_Principal.ErrorProvider, txt_Pais_Origem_Carga, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
+                            e.Cancel = True
+                        Else
+                            ' Only the first row's DS_PAIS is used. A NULL value ends in the Catch.
+                            lbl_Pais_Origem_Carga.Text = .Fields("DS_PAIS").Value
+                            Call Provider_Erro(frm_Principal.ErrorProvider, txt_Pais_Origem_Carga, "", ErrorIconAlignment.MiddleLeft)
+                        End If
+                    Finally
+                        If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
+                    End Try
                     Rst_Pequisa = Nothing
                 End With
             Else
