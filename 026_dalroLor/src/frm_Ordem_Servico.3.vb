@@ -141,6 +141,7 @@ Partial Public Class frm_Ordem_Servico
                 ' Each check exits on its first hit, so the user sees one blocking link at a time.
                 If Trim(Ds_Msg) <> "" Then
                     MsgBox(Ds_Msg, MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                    If TbSelecao.State = 1 Then TbSelecao.Close()
                     Exit Sub
                 End If
                 'VERIFICA SE OS PEDIDOS ESTAO VINCULADOS A UM PEDIDO DE VENDA...
@@ -163,6 +164,7 @@ Partial Public Class frm_Ordem_Servico
                 End With
                 If Trim(Ds_Msg) <> "" Then
                     MsgBox(Ds_Msg, MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                    If TbSelecao.State = 1 Then TbSelecao.Close()
                     Exit Sub
                 End If
                 'VERIFICA SE EXISTE REQUISICOES VINCULADAS AO SERVICO...
@@ -199,6 +201,7 @@ Partial Public Class frm_Ordem_Servico
                 End If
                 If Trim(Ds_Msg) <> "" Then
                     MsgBox(Ds_Msg, MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                    If TbSelecao.State = 1 Then TbSelecao.Close()
                     Exit Sub
                 End If
                 frm_Principal.st_Status.Text = "Aguarde... Verificando se Existem Ordem de Produção Vinculada."
@@ -210,6 +213,7 @@ Partial Public Class frm_Ordem_Servico
                     MsgBox("Existe Ordem de Produção Vinculada a Ordem de Serviço Atual!" & vbCrLf & _
                            "Impossível Excluir." & vbCrLf & _
                            "Lançamento de Ordem de Produção Nr.: " & Ds_Code_OF, MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                    If TbSelecao.State = 1 Then TbSelecao.Close()
                     Exit Sub
                 End If
 
@@ -219,7 +223,7 @@ Partial Public Class frm_Ordem_Servico
                 Application.DoEvents()
                 'EXCLUI SERVICO SELECIONADO...
                 Call Loading_Inicia(False)
-                Dim _cdEvento = Funcoes.retornarValorConsulta(Of Integer)(String.Format("SELECT CD_EVENTO FROM TBL_ENTIDADES_EVENTOS WHERE CD_ORDEM_SERVICO = {0}", Val(txt_Codigo.Text)), 0, False)
+                Dim _cdEvento = Funcoes.retornarValorConsulta(Of Integer)(String.Format("SELECT CD_EVENTO FROM TBL_ENTIDADES_EVENTOS WHERE CD_ORDEM_SERVICO = {0}", Val(lbl_Cod.Text)), 0, False)
 
                 ' The event is kept. Only its link to this order is cleared, and this happens
                 ' before the order rows are deleted.
