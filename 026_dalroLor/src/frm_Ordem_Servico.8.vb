@@ -836,7 +836,7 @@ Partial Public Class frm_Ordem_Servico
                                 .Close()
                             End With
 
-                            If Not IsNumeric(Vl_Cme) Then
+                            If Not (IsNumeric(Vl_Cme) AndAlso Convert.ToInt32(Vl_Cme) > 0) Then
                                 Procedures.Transacao_Cancelar(Me)
 
                                 MsgBox("Natureza do Estoque do Serviço " & Rs.Fields("DS_MATERIAL").Value & " não está Configurado no Cadastro de Serviços!" _
@@ -1175,6 +1175,7 @@ Partial Public Class frm_Ordem_Servico
 
             If Not Procedures.Calcula_Estoque_OS(lbl_Cod.Text, Me, False, X_Valida_Estoque_Materia_Prima) Then
                 Procedures.Transacao_Cancelar(Me)
+                Procedures.Loading_Fim(False)
                 Exit Sub
             End If
 
@@ -1241,8 +1242,10 @@ Partial Public Class frm_Ordem_Servico
 
             Conexao_ExecutarSQL(ConexaoBd.CnBanco, "EXEC SP_RATEIO_CUSTO_NOTAS_FATURAMENTO " & cd_Nota_Fiscal)
             Conexao_ExecutarSQL(ConexaoBd.CnBanco, "EXEC SP_TOTAL_NOTAS_FATURAMENTO " & cd_Nota_Fiscal)
-            Conexao_ExecutarSQL(ConexaoBd.CnBanco, "EXEC SP_RATEIO_CUSTO_NOTAS_FATURAMENTO " & Codigo_Pesquisado)
-            Conexao_ExecutarSQL(ConexaoBd.CnBanco, "EXEC SP_TOTAL_NOTAS_FATURAMENTO " & Codigo_Pesquisado)
+            If NR_FORMA_FATURAMENTO_ORDEM_SERVICO = 1 AndAlso Codigo_Pesquisado > 0 Then
+                Conexao_ExecutarSQL(ConexaoBd.CnBanco, "EXEC SP_RATEIO_CUSTO_NOTAS_FATURAMENTO " & Codigo_Pesquisado)
+                Conexao_ExecutarSQL(ConexaoBd.CnBanco, "EXEC SP_TOTAL_NOTAS_FATURAMENTO " & Codigo_Pesquisado)
+            End If
             Verifica_Regra_Impostos(Me, cd_Nota_Fiscal, 1)
 
             Call _reformaTributariaServico.CalcularTotaisCabecalho("TBL_NOTAS_FATURAMENTO", cd_Nota_Fiscal, txt_Cliente.Text)
