@@ -181,6 +181,8 @@ Partial Public Class frm_Ordem_Servico
                         UF_Cliente = Busca_UF_Cliente(Codigo_Lancamento)
                         UF_Filial = Busca_UF_Filial(Codigo_Lancamento)
 
+                        Dim Placa_Gravada As Boolean = False
+
                         Do While Not .EOF
                             If Rst_Ordem_Servico.Fields("X_SERVICO").Value = True Then
                                 With Rst_Material
@@ -204,7 +206,7 @@ Partial Public Class frm_Ordem_Servico
                                         If Not CBool(IsDBNull(Rst_Material.Fields("CD_CME_DUF").Value)) Then
                                             Codigo_CME_DUF = Rst_Material.Fields("CD_CME_DUF").Value
                                         Else
-                                            Codigo_CME_DUF = retornarValorConsulta(Of Integer)($"SELECT CD_CME_FUF FROM TBL_MATERIAIS_SUBGRUPO WHERE CD_SUBGRUPO = {Rst_Material.Fields("CD_SUBGRUPO").Value}", 0, False)
+                                            Codigo_CME_DUF = retornarValorConsulta(Of Integer)($"SELECT CD_CME_DUF FROM TBL_MATERIAIS_SUBGRUPO WHERE CD_SUBGRUPO = {Rst_Material.Fields("CD_SUBGRUPO").Value}", 0, False)
 
                                             If Codigo_CME_DUF = 0 Then
                                                 Codigo_CME_DUF = retornarValorConsulta(Of Integer)($"SELECT CD_CME_DUF FROM TBL_EMPRESAS_FILIAIS WHERE CD_FILIAL = {Codigo_Filial}", 0, False)
@@ -231,7 +233,7 @@ Partial Public Class frm_Ordem_Servico
 
                                 ' Returning here stops the loop. The header and any lines
                                 ' inserted so far remain.
-                                If Not IsNumeric(Codigo_CME_DUF) Then
+                                If Not IsNumeric(Codigo_CME_DUF) OrElse CDbl(Codigo_CME_DUF) = 0 Then
                                     MsgBox("Natureza do Estoque do Serviço: " & .Fields("DS_MATERIAL").Value & " não está Configurado no Cadastro de Serviços!" & vbNewLine &
                                            "Favor Verificar Configurações.", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, My.Application.Info.Title)
 
@@ -289,9 +291,10 @@ Partial Public Class frm_Ordem_Servico
                             Dim DS_Placa As String
                             DS_Placa = ""
 
-                            ' This runs once per imported row, not once per order, so the
-                            ' plate/km text is appended to DS_OBS on every pass.
-                            If utilizaPlacaKmObsOS Then
+                            ' The plate/km text is appended to DS_OBS only on the first
+                            ' pass.
+                            If utilizaPlacaKmObsOS AndAlso Not Placa_Gravada Then
+                                Placa_Gravada = True
                                 DS_Placa = BuscarPlacaKmOrdemServico(CInt(lbl_Cod.Text))
 
                                 CnBanco.Execute($"UPDATE TBL_NOTAS_FATURAMENTO SET DS_OBS = REPLACE(DS_OBS, ' Ordem de Serviço Nr', '') + CHAR(13)+CHAR(10) +'{Replace(RemoverAcentos(DS_Placa, Nothing), "'", "''")}' WHERE CD_LANCAMENTO = {Codigo_Lancamento}")
