@@ -34,9 +34,8 @@ Partial Public Class frm_Ordem_Servico_Agrupamento
                 Filtro_SQL = "(CD_ORDEM > 0) AND (VL_TOTAL > 0) AND (CD_CLIENTE IS NOT NULL)"
                 Filtro_Principal = "(CD_ORDEM > 0) AND (VL_TOTAL > 0) AND (CD_CLIENTE IS NOT NULL)"
 
-                ' Only the end date is tested, but the start date is converted as well. If the
-                ' start date does not parse, CDate throws and the load stops in the Catch.
-                If IsDate(txt_DtFinal_Emissao.Text) Then
+                ' The date range applies only when both the start and the end date parse.
+                If IsDate(txt_DtInicial_Emissao.Text) AndAlso IsDate(txt_DtFinal_Emissao.Text) Then
                     ' Sending yyyy-MM-dd text through CONVERT style 102 keeps the server's reading
                     ' of the date independent of the client's regional format.
                     Filtro_SQL = Filtro_SQL & " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial_Emissao.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal_Emissao.Text), "yyyy-MM-dd") & "', 102))"
@@ -207,6 +206,8 @@ Partial Public Class frm_Ordem_Servico_Agrupamento
                 Formata_Campos()
                 Verifica_Itens()
 
+            Else
+                lbl_VlTotal_Geral.Text = Format(0, "Standard")
             End If
 
             Procedures.Loading_Fim(False)
@@ -280,6 +281,9 @@ Partial Public Class frm_Ordem_Servico_Agrupamento
                 lbl_VlTotal_Itens.Text = Format(CDbl(Ds_Itens.Tables("DBO.TBL_ORDEM_SERVICO_ITENS").Compute("Sum(VL_LIQUIDO)", "")), "Standard")
                 lbl_NrQtde_Itens.Text = Format(CDbl(Ds_Itens.Tables("DBO.TBL_ORDEM_SERVICO_ITENS").Compute("Sum(NR_QUANTIDADE)", "")), "Standard")
                 Formata_Campos()
+            Else
+                lbl_VlTotal_Itens.Text = Format(0, "Standard")
+                lbl_NrQtde_Itens.Text = Format(0, "Standard")
             End If
 
             Filtro_Itens = String.Empty
@@ -430,14 +434,14 @@ Partial Public Class frm_Ordem_Servico_Agrupamento
             'Itens
             If Not IsNumeric(lbl_VlTotal_Itens.Text) Then lbl_VlTotal_Itens.Text = 0
             If Not IsNumeric(lbl_NrQtde_Itens.Text) Then lbl_NrQtde_Itens.Text = 0
-            'Itens
-            If Not IsNumeric(lbl_VlTotal_Itens.Text) Then lbl_VlTotal_Itens.Text = 0
+            'Serviços
+            If Not IsNumeric(lbl_VlTotal_Servicos.Text) Then lbl_VlTotal_Servicos.Text = 0
             'Serviços
             If Not IsNumeric(lbl_NrQtde_Servicos.Text) Then lbl_NrQtde_Servicos.Text = 0
 
             lbl_VlTotal_Itens.Text = Format(lbl_VlTotal_Itens.Text, "Standard")
             lbl_NrQtde_Itens.Text = Format(lbl_NrQtde_Itens.Text, "Standard")
-            lbl_VlTotal_Itens.Text = Format(lbl_VlTotal_Itens.Text, "Standard")
+            lbl_VlTotal_Servicos.Text = Format(lbl_VlTotal_Servicos.Text, "Standard")
             lbl_NrQtde_Servicos.Text = Format(lbl_NrQtde_Servicos.Text, "Standard")
 
             lbl_VlTotal_Geral.Text = Format(lbl_VlTotal_Geral.Text, "Standard")
