@@ -19,12 +19,13 @@ Partial Public Class frm_Ordem_Servico_Agrupamento
         ' Cod_Lanc_OS is pasted into SQL text, so a non-numeric value makes the method do nothing,
         ' silently.
         If IsNumeric(Cod_Lanc_OS) Then
+            Dim rs_Itens_OS As Recordset = Nothing
             Try
                 Dim SQL = ""
 
                 ' A client-side cursor makes RecordCount reliable; a server-side forward-only
                 ' cursor can report -1 and the copy loop would be skipped.
-                Dim rs_Itens_OS As New Recordset With {
+                rs_Itens_OS = New Recordset With {
                     .ActiveConnection = CnBanco,
                     .CursorLocation = CursorLocationEnum.adUseClient
                 }
@@ -109,6 +110,8 @@ Partial Public Class frm_Ordem_Servico_Agrupamento
                 Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " _
                             & MethodBase.GetCurrentMethod.Name, Me.Name)
 
+            Finally
+                If rs_Itens_OS IsNot Nothing AndAlso rs_Itens_OS.State = 1 Then rs_Itens_OS.Close()
             End Try
         End If
     End Sub
@@ -125,10 +128,11 @@ Partial Public Class frm_Ordem_Servico_Agrupamento
     Private Sub Gera_Servicos_OS(ordensServicoAgrupamento As List(Of OrdemServicoAgrupamento),
                                  Cod_Lanc_OS As String)
         If IsNumeric(Cod_Lanc_OS) Then
+            Dim rs_Itens_OS As Recordset = Nothing
             Try
                 Dim SQL = ""
 
-                Dim rs_Itens_OS As New Recordset With {
+                rs_Itens_OS = New Recordset With {
                     .ActiveConnection = CnBanco,
                     .CursorLocation = CursorLocationEnum.adUseClient
                 }
@@ -245,6 +249,8 @@ Partial Public Class frm_Ordem_Servico_Agrupamento
                 Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " _
                             & MethodBase.GetCurrentMethod.Name, Me.Name)
 
+            Finally
+                If rs_Itens_OS IsNot Nothing AndAlso rs_Itens_OS.State = 1 Then rs_Itens_OS.Close()
             End Try
         End If
     End Sub
