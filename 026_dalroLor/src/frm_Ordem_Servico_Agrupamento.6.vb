@@ -59,6 +59,7 @@ Partial Public Class frm_Ordem_Servico_Agrupamento
                     End If
                     If Trim(Cd_Vendedor_Indicador) = "" Then
                         Cd_Vendedor_Indicador = Vendedor_Indicador
+                        Igual = True
                     Else
                         ' Only the expected code is trimmed. The value from the row is compared as
                         ' read, so surrounding spaces in CD_VENDEDOR_INDICADOR count as a
