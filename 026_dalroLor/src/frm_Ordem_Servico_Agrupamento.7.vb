@@ -91,7 +91,7 @@ Partial Public Class frm_Ordem_Servico_Agrupamento
                     e.Cancel = True
                 Else
                     'Validações. 
-                    If CDate(txt_DtFinal_Emissao.Text) < CDate(txt_DtInicial_Emissao.Text) Then
+                    If IsDate(txt_DtInicial_Emissao.Text) AndAlso CDate(txt_DtFinal_Emissao.Text) < CDate(txt_DtInicial_Emissao.Text) Then
                         ' A final date earlier than the initial one only shows the error icon.
                         ' e.Cancel is not set, so focus can still leave the field. Equal dates are
                         ' accepted.
@@ -315,7 +315,7 @@ Partial Public Class frm_Ordem_Servico_Agrupamento
 
     Private Sub txt_FrPagto_Boleto_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txt_FrPagto_OS.KeyDown
         Try
-            If e.KeyCode = Cd_Campo_Pesq Then btn_FrPagto_Click(sender, e) 'Botão de Pesquisa.
+            If e.KeyCode = Cd_Campo_Pesq Then btn_FrPagto_Boleto_Click(sender, e) 'Botão de Pesquisa.
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
