@@ -14,6 +14,7 @@ Partial Public Class frm_Ordem_Servico_Configuracoes
             Application.DoEvents()
 
             Loading_Inicia(False)
+            Try
 
             With TbConfiguracao_Pedidos
                 Dim strSql As String = ""
@@ -30,7 +31,6 @@ Partial Public Class frm_Ordem_Servico_Configuracoes
                 ' When no row matches, Loading_Fim runs and the method returns before
                 ' Controla_Botoes(4), so the button state is not changed.
                 If .RecordCount <= 0 Then
-                    Loading_Fim(False)
                     Exit Sub
                 Else
                     ' The IsNumeric guards skip NULL codes, so those boxes keep their earlier
@@ -92,6 +92,9 @@ Partial Public Class frm_Ordem_Servico_Configuracoes
                     If Not IsDBNull(.Fields("DS_FORMA_PAGAMENTO").Value) Then lbl_Forma_Pagamento.Text = .Fields("DS_FORMA_PAGAMENTO").Value
                 End If
             End With
+            Finally
+                Loading_Fim(False)
+            End Try
 
             If ActiveControl IsNot Nothing Then
                 txt_DescCampo = ActiveControl.Text
