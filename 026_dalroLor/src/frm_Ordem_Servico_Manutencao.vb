@@ -420,7 +420,7 @@ Public Class frm_Ordem_Servico_Manutencao
                             End If
 
                             CnBanco.Execute("UPDATE DBO.TBL_ORDEM_SERVICO SET " & Campo & " = " & _
-                                            Replace(Format(CDbl(txt_Para.Text), "Standard"), ",", ".") & ", " & _
+                                            Valor_Numerico_Sql(txt_Para.Text) & ", " & _
                                             "CD_USUARIOAT = " & Codigo_Usuario & " WHERE CD_ORDEM = " & _
                                             dgv_Pesquisa.Rows(I).Cells("CD_ORDEM").Value)
 
@@ -517,6 +517,8 @@ Public Class frm_Ordem_Servico_Manutencao
                                                     "WHERE CD_ORDEM = " & dgv_Pesquisa.Rows(I).Cells("CD_ORDEM").Value)
 
                                     '* Atualiza na Tabela de Serviços
+                                    CnBanco.BeginTrans()
+                                    Try
                                     CnBanco.Execute("ALTER TABLE TBL_ORDEM_SERVICO_SERVICOS DISABLE TRIGGER TRG_TBL_ORDEM_SERVICO_SERVICOS_REGATUALIZAR")
                                     ' This UPDATE runs while
                                     ' TRG_TBL_ORDEM_SERVICO_SERVICOS_REGATUALIZAR is disabled by
@@ -529,6 +531,11 @@ Public Class frm_Ordem_Servico_Manutencao
                                     ' Keep this right after the UPDATE so the trigger is off only
                                     ' for this order's service rows.
                                     CnBanco.Execute("ALTER TABLE TBL_ORDEM_SERVICO_SERVICOS ENABLE TRIGGER TRG_TBL_ORDEM_SERVICO_SERVICOS_REGATUALIZAR")
+                                    CnBanco.CommitTrans()
+                                    Catch
+                                    CnBanco.RollbackTrans()
+                                    Throw
+                                    End Try
 
                                 Case Else
 
@@ -1151,8 +1158,9 @@ Public Class frm_Ordem_Servico_Manutencao
     End Sub
 
     ''' <summary>
-    ''' A numeric entry is checked against active clients. A non-blank, non-numeric entry opens the
-    ''' client search instead and is cleared if the search does not leave a number behind. e.Cancel
+    ''' A numeric entry is checked against active clients. A list of codes separated by ";" is kept
+    ''' as typed. Any other non-blank, non-numeric entry opens the client search instead and is
+    ''' cleared if the search does not leave a number behind. e.Cancel
     ''' keeps focus here while the code is unknown.
     ''' </summary>
     Private Sub txt_Cliente_Validating(sender As System.Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Cliente.Validating
@@ -1211,6 +1219,13 @@ Public Class frm_Ordem_Servico_Manutencao
 
                     '* Atualiza recordSet
                     Tb = Nothing
+
+                ElseIf InStr(txt_Cliente.Text, ";") > 0 Then
+
+                    lbl_Cliente.Text = ""
+
+                    Call Provider_Erro(frm_Principal.ErrorProvider,
+                                   txt_Cliente)
 
                 Else
 
@@ -1659,8 +1674,8 @@ Public Class frm_Ordem_Servico_Manutencao
 
 
                 ' An earlier final date only flags the field; e.Cancel is not set, so focus can
-                ' still move on.
-                If CDate(txt_DtEmissao_Final.Text) < CDate(txt_DtEmissao_Inicial.Text) Then
+                ' still move on. A blank initial date leaves nothing to compare with.
+                If IsDate(txt_DtEmissao_Inicial.Text) AndAlso CDate(txt_DtEmissao_Final.Text) < CDate(txt_DtEmissao_Inicial.Text) Then
 
                     Call Provider_Erro(frm_Principal.ErrorProvider,
                                    txt_DtEmissao_Final, "A Data de Emissão Final deve ser Maior que a Data de Emissão Inicial.")
