@@ -282,6 +282,7 @@ Partial Public Class frm_Ordem_Servico_Materia_Prima
                             lbl_NrQuantidade_Convertida.Visible = False
                             lbl_VlUnitario_Convertido.Visible = False
                             Nr_Fator_Conversao = 0
+                            Tabela.Close()
                             Exit Sub
                         End If
                         Tabela.Close()
