@@ -25,6 +25,7 @@ Partial Public Class frm_Ordem_Servico_Materia_Prima
                     .CursorLocation = ADODB.CursorLocationEnum.adUseClient
                     StSql = "SELECT NR_FATOR_CONVERSAO, DS_UNIDADE FROM DBO.TBL_MATERIAIS_UNIDADE WHERE CD_UNIDADE = " & txt_Unidade_Conversao.Text
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst_Unidade, StSql)
+                    Try
                     StSql = String.Empty
                     If .RecordCount = 0 Then
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Unidade_Conversao, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
@@ -38,7 +39,9 @@ Partial Public Class frm_Ordem_Servico_Materia_Prima
                         ' cleared.
                         Conversao_Unidade()
                     End If
-                    .Close()
+                    Finally
+                        Fechar_Recordset(Rst_Unidade)
+                    End Try
                 End With
                 Rst_Unidade = Nothing
             Else
