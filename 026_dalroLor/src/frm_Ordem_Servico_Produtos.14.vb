@@ -111,7 +111,10 @@ Partial Public Class frm_Ordem_Servico_Produtos
         Catch Exc As Exception
             ' CancelUpdate is attempted only if the recordset reached Open. A failure before that
             ' leaves it closed, and the method returns False.
-            If RsPesq.State = ObjectStateEnum.adStateOpen Then RsPesq.CancelUpdate()
+            If RsPesq.State = ObjectStateEnum.adStateOpen Then
+                RsPesq.CancelUpdate()
+                RsPesq.Close()
+            End If
             Trata_Erros(Exc.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
 
@@ -222,6 +225,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
             If BuscaNomePesquisaSecundaria(txtAlmoxarifado.Text, "TBL_MATERIAIS_ALMOXARIFADO", lbl_Almoxarifado, txtAlmoxarifado, "DS_ALMOXARIFADO", "CD_ALMOXARIFADO", "", False, False) = True Then Call Provider_Erro(frm_Principal.ErrorProvider, txtAlmoxarifado, "", ErrorIconAlignment.MiddleLeft)
 
         Catch Exc As Exception
+            Call Trata_Erros(Exc.Message + vbNewLine + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
 
