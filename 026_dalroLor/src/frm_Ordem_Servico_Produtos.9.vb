@@ -327,8 +327,14 @@ Partial Public Class frm_Ordem_Servico_Produtos
             ' Comparing the text to 7 converts it to a number, and an empty text would throw. The
             ' blank check avoids that. When the status is 7 the form closes with no prompt and no
             ' error check.
-            If String.IsNullOrWhiteSpace(frm_Ordem_Servico_Simplificado.ed_Status.Text) = False Then
-                If frm_Ordem_Servico_Simplificado.ed_Status.Text = 7 Then Exit Sub
+            If frm_Chamou_Item = "frm_Ordem_Servico" Then
+                If String.IsNullOrWhiteSpace(frm_Ordem_Servico.ed_Status.Text) = False Then
+                    If frm_Ordem_Servico.ed_Status.Text = 7 Then Exit Sub
+                End If
+            ElseIf frm_Chamou_Item = "frm_Ordem_Servico_Simplificado" Then
+                If String.IsNullOrWhiteSpace(frm_Ordem_Servico_Simplificado.ed_Status.Text) = False Then
+                    If frm_Ordem_Servico_Simplificado.ed_Status.Text = 7 Then Exit Sub
+                End If
             End If
 
             If TbPermissoes.Fields("X_Alterar").Value = True Then
