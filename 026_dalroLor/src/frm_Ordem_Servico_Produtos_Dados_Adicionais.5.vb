@@ -84,7 +84,7 @@ Partial Public Class frm_Ordem_Servico_Produtos_Dados_Adicionais
                     If Not IsDBNull(Tb_DadosAdicionais.Fields("DS_SULCO_INSPECAO_INICIAL").Value) Then txt_Sulco_Inspecao_Inicial.Text = Tb_DadosAdicionais.Fields("DS_SULCO_INSPECAO_INICIAL").Value
                     If Not IsDBNull(Tb_DadosAdicionais.Fields("DS_LAUDO_INSPECAO_INICIAL").Value) Then txt_Laudo_Inspecao_Inicial.Text = Tb_DadosAdicionais.Fields("DS_LAUDO_INSPECAO_INICIAL").Value
                     X_Aprovado_Inspecao_Inicial.Checked = Tb_DadosAdicionais.Fields("X_APROVADO_INSPECAO_INICIAL").Value
-                    X_Reprocesso_Inspecao_Inicial.Checked = Tb_DadosAdicionais.Fields("X_REPROVADO_INSPECAO_INICIAL").Value
+                    X_Reprovado_Inspecao_Inicial.Checked = Tb_DadosAdicionais.Fields("X_REPROVADO_INSPECAO_INICIAL").Value
                     X_Reprocesso_Inspecao_Inicial.Checked = Tb_DadosAdicionais.Fields("X_REPROCESSO_INSPECAO_INICIAL").Value
 
                     'Raspagem
@@ -133,14 +133,14 @@ Partial Public Class frm_Ordem_Servico_Produtos_Dados_Adicionais
                     If Not IsDBNull(Tb_DadosAdicionais.Fields("DS_OBS_CONSERTO").Value) Then txt_Obs_Conserto.Text = Tb_DadosAdicionais.Fields("DS_OBS_CONSERTO").Value
                     ' The quadrant and patch numbers are copied only when they are not blank after
                     ' trimming. A value made only of spaces leaves the box unchanged.
-                    If Trim(Tb_DadosAdicionais.Fields("NR_QUADRANTE_HUM_CONSERTO").Value) <> "" Then txt_Quadrante_Hum_Conserto.Text = Tb_DadosAdicionais.Fields("NR_QUADRANTE_HUM_CONSERTO").Value
-                    If Trim(Tb_DadosAdicionais.Fields("NR_QUADRANTE_DOIS_CONSERTO").Value) <> "" Then txt_Quadrante_Dois_Conserto.Text = Tb_DadosAdicionais.Fields("NR_QUADRANTE_DOIS_CONSERTO").Value
-                    If Trim(Tb_DadosAdicionais.Fields("NR_QUADRANTE_TRES_CONSERTO").Value) <> "" Then txt_Quadrante_Tres_Conserto.Text = Tb_DadosAdicionais.Fields("NR_QUADRANTE_TRES_CONSERTO").Value
-                    If Trim(Tb_DadosAdicionais.Fields("NR_QUADRANTE_QUATRO_CONSERTO").Value) <> "" Then txt_Quadrante_Quatro_Conserto.Text = Tb_DadosAdicionais.Fields("NR_QUADRANTE_QUATRO_CONSERTO").Value
-                    If Trim(Tb_DadosAdicionais.Fields("NR_MANCHAO_HUM_CONSERTO").Value) <> "" Then txt_Manchao_Hum_Conserto.Text = Tb_DadosAdicionais.Fields("NR_MANCHAO_HUM_CONSERTO").Value
-                    If Trim(Tb_DadosAdicionais.Fields("NR_MANCHAO_DOIS_CONSERTO").Value) <> "" Then txt_Manchao_Dois_Conserto.Text = Tb_DadosAdicionais.Fields("NR_MANCHAO_DOIS_CONSERTO").Value
-                    If Trim(Tb_DadosAdicionais.Fields("NR_MANCHAO_TRES_CONSERTO").Value) <> "" Then txt_Manchao_Tres_Conserto.Text = Tb_DadosAdicionais.Fields("NR_MANCHAO_TRES_CONSERTO").Value
-                    If Trim(Tb_DadosAdicionais.Fields("NR_MANCHAO_QUATRO_CONSERTO").Value) <> "" Then txt_Manchao_Quatro_Conserto.Text = Tb_DadosAdicionais.Fields("NR_MANCHAO_QUATRO_CONSERTO").Value
+                    If Not IsDBNull(Tb_DadosAdicionais.Fields("NR_QUADRANTE_HUM_CONSERTO").Value) AndAlso Trim(Tb_DadosAdicionais.Fields("NR_QUADRANTE_HUM_CONSERTO").Value) <> "" Then txt_Quadrante_Hum_Conserto.Text = Tb_DadosAdicionais.Fields("NR_QUADRANTE_HUM_CONSERTO").Value
+                    If Not IsDBNull(Tb_DadosAdicionais.Fields("NR_QUADRANTE_DOIS_CONSERTO").Value) AndAlso Trim(Tb_DadosAdicionais.Fields("NR_QUADRANTE_DOIS_CONSERTO").Value) <> "" Then txt_Quadrante_Dois_Conserto.Text = Tb_DadosAdicionais.Fields("NR_QUADRANTE_DOIS_CONSERTO").Value
+                    If Not IsDBNull(Tb_DadosAdicionais.Fields("NR_QUADRANTE_TRES_CONSERTO").Value) AndAlso Trim(Tb_DadosAdicionais.Fields("NR_QUADRANTE_TRES_CONSERTO").Value) <> "" Then txt_Quadrante_Tres_Conserto.Text = Tb_DadosAdicionais.Fields("NR_QUADRANTE_TRES_CONSERTO").Value
+                    If Not IsDBNull(Tb_DadosAdicionais.Fields("NR_QUADRANTE_QUATRO_CONSERTO").Value) AndAlso Trim(Tb_DadosAdicionais.Fields("NR_QUADRANTE_QUATRO_CONSERTO").Value) <> "" Then txt_Quadrante_Quatro_Conserto.Text = Tb_DadosAdicionais.Fields("NR_QUADRANTE_QUATRO_CONSERTO").Value
+                    If Not IsDBNull(Tb_DadosAdicionais.Fields("NR_MANCHAO_HUM_CONSERTO").Value) AndAlso Trim(Tb_DadosAdicionais.Fields("NR_MANCHAO_HUM_CONSERTO").Value) <> "" Then txt_Manchao_Hum_Conserto.Text = Tb_DadosAdicionais.Fields("NR_MANCHAO_HUM_CONSERTO").Value
+                    If Not IsDBNull(Tb_DadosAdicionais.Fields("NR_MANCHAO_DOIS_CONSERTO").Value) AndAlso Trim(Tb_DadosAdicionais.Fields("NR_MANCHAO_DOIS_CONSERTO").Value) <> "" Then txt_Manchao_Dois_Conserto.Text = Tb_DadosAdicionais.Fields("NR_MANCHAO_DOIS_CONSERTO").Value
+                    If Not IsDBNull(Tb_DadosAdicionais.Fields("NR_MANCHAO_TRES_CONSERTO").Value) AndAlso Trim(Tb_DadosAdicionais.Fields("NR_MANCHAO_TRES_CONSERTO").Value) <> "" Then txt_Manchao_Tres_Conserto.Text = Tb_DadosAdicionais.Fields("NR_MANCHAO_TRES_CONSERTO").Value
+                    If Not IsDBNull(Tb_DadosAdicionais.Fields("NR_MANCHAO_QUATRO_CONSERTO").Value) AndAlso Trim(Tb_DadosAdicionais.Fields("NR_MANCHAO_QUATRO_CONSERTO").Value) <> "" Then txt_Manchao_Quatro_Conserto.Text = Tb_DadosAdicionais.Fields("NR_MANCHAO_QUATRO_CONSERTO").Value
                     X_Vazado_Conserto.Checked = Tb_DadosAdicionais.Fields("X_VAZADO_CONSERTO").Value
                     X_Reforco_Conserto.Checked = Tb_DadosAdicionais.Fields("X_REFORCO_CONSERTO").Value
 
