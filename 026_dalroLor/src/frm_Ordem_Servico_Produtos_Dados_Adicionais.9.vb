@@ -41,6 +41,7 @@ Partial Public Class frm_Ordem_Servico_Produtos_Dados_Adicionais
                 ' employees, so a code that exists but lacks the flag is reported as not found.
                 sSQL = "SELECT CD_ENTIDADE, DS_ENTIDADE FROM DBO.TBL_ENTIDADES WHERE CD_ENTIDADE = " & txt_Operador_Enchimento.Text & " AND X_FUNCIONARIO = 1"
                 Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rs, sSQL)
+                Try
                 sSQL = String.Empty
 
                 ' A zero count cancels validation, so focus stays in the box until a valid
@@ -56,7 +57,9 @@ Partial Public Class frm_Ordem_Servico_Produtos_Dados_Adicionais
                           txt_Operador_Enchimento, "", ErrorIconAlignment.MiddleLeft)
                 End If
 
+                Finally
                 .Close()
+                End Try
             End With
             rs = Nothing
         Catch ex As Exception
