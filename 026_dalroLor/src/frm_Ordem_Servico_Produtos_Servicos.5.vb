@@ -280,6 +280,7 @@ Partial Public Class frm_Ordem_Servico_Produtos_Servicos
                     End If
                 End If
 
+                Try
                 If Rst_Pesquisa.RecordCount = 0 Then
                     Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Produto, "Nenhum Produto com este Código.", ErrorIconAlignment.MiddleLeft)
                     e.Cancel = True
@@ -294,7 +295,9 @@ Partial Public Class frm_Ordem_Servico_Produtos_Servicos
                     txt_VlUnitario.Text = Funcoes.Busca_CustoMedio(txt_Produto.Text, Variaveis.Codigo_Filial)
                     Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Produto, "", ErrorIconAlignment.MiddleLeft)
                 End If
-                Rst_Pesquisa.Close()
+                Finally
+                    Rst_Pesquisa.Close()
+                End Try
                 Rst_Pesquisa = Nothing
             Else
                 If txt_Produto.Text <> "" Then
