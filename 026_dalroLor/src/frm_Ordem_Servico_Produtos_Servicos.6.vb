@@ -81,7 +81,10 @@ Partial Public Class frm_Ordem_Servico_Produtos_Servicos
                 ' work.
                 Call Application.DoEvents()
 
-                If MsgBox("Confirma Recusar Produto: " & dgv_Produtos_Vinculado.CurrentRow.Cells(2).Value & " ?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.No Then Exit Sub
+                If MsgBox("Confirma Recusar Produto: " & dgv_Produtos_Vinculado.CurrentRow.Cells(2).Value & " ?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.No Then
+                    My.Forms.frm_Principal.st_Status.Text = "Pronto."
+                    Exit Sub
+                End If
 
                 If dgv_Produtos_Vinculado.Columns(e.ColumnIndex).Name = "BTN_RECUZADO" Then
                     ' Rejecting sets the X_RECUZADO flag and appends a note to DS_OBS for the same
