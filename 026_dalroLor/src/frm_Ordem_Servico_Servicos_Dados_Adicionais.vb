@@ -189,8 +189,8 @@ Public Class frm_Ordem_Servico_Servicos_Dados_Adicionais
                             'Atribui Valores Atuais ao Vetor
                             Vetor_Dados_Atual = Carrega_Vetor_Dados_Tela(Me)
 
-                            ' Only a baseline taken by an earlier pass through here makes the
-                            ' array longer than one element. After Case 1 resets it to a single
+                            ' Only a baseline taken by Localizar or an earlier pass through here
+                            ' makes the array longer than one element. After Case 1 resets it to a single
                             ' slot, the first save or cancel only records a baseline and logs
                             ' nothing. Each later pass logs the differences against the previous
                             ' snapshot.
@@ -502,6 +502,11 @@ Public Class frm_Ordem_Servico_Servicos_Dados_Adicionais
 
             'Carrega Cabeçalho 
             Call Carrega_Dados_Cabecalho()
+
+            ' The first load records the baseline that the next save compares against.
+            If Vetor_Dados_Anterior.Length <= 1 Then
+                Vetor_Dados_Anterior = Carrega_Vetor_Dados_Tela(Me)
+            End If
 
             ' The form enters edit mode as soon as a record loads, if the user has X_ALTERAR.
             Call Controla_Botoes(3)
