@@ -37,6 +37,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
                 If .RecordCount > 0 Then
                     MsgBox("Atenção! Requisição já Gerada com essa Ordem de Serviço!" & vbNewLine & _
                            "Código do Lançamento da Requisição: " & !CD_REQUISICAO.Value, MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                    .Close()
                     Exit Sub
                 End If
 
