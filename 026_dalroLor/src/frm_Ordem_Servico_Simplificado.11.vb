@@ -246,11 +246,6 @@ Partial Public Class frm_Ordem_Servico_Simplificado
             Cod_Pedido = Funcoes.Busca_Identity("TBL_PEDIDOS")
 
             If IsNumeric(Cod_Pedido) Then
-                If utilizaPlacaKmObsOS Then
-                    Dim ObservacaoOS As String = Funcoes.BuscarPlacaKmOrdemServico(CInt(Me.lbl_Cod.Text))
-                    ConexaoBd.CnBanco.Execute(String.Format("UPDATE TBL_PEDIDOS SET DS_OBS = '{0}' WHERE CD_ORCAMENTO = {1}", Replace(ObservacaoOS, "'", "''"), Cod_Pedido))
-                End If
-
                 Dim Rd_Itens_Servicos As New ADODB.Recordset
                 Dim Rd_Pesquisa As New ADODB.Recordset
 
@@ -406,6 +401,8 @@ Partial Public Class frm_Ordem_Servico_Simplificado
 
                             Al_COFINS = 0
                             Al_PIS = 0
+                            Margem_SF = 0
+                            Al_ICMS_SUBST = 0
 
                             If Rd_Itens_Servicos.Fields("X_SERVICO").Value = False Then
                                 dtsGT = Funcoes.Get_Grade_Tributaria(Me, "", Me.txt_Cliente.Text, Rd_Itens_Servicos.Fields("CD_MATERIAL").Value, UFDestino, False, 0, 0)
@@ -636,8 +633,10 @@ Partial Public Class frm_Ordem_Servico_Simplificado
             Call ConexaoBd.CnBanco.Execute("EXEC SP_RATEIO_CUSTO_PEDIDOS " & Cod_Pedido)
             Call ConexaoBd.CnBanco.Execute("EXEC SP_TOTAL_PEDIDOS " & Cod_Pedido)
             ' Calcular Rateio e Total do Pedido de Serviço...
-            Call ConexaoBd.CnBanco.Execute("EXEC SP_RATEIO_CUSTO_PEDIDOS " & Variaveis.Codigo_Pesquisado)
-            Call ConexaoBd.CnBanco.Execute("EXEC SP_TOTAL_PEDIDOS " & Variaveis.Codigo_Pesquisado)
+            If Servico Then
+                Call ConexaoBd.CnBanco.Execute("EXEC SP_RATEIO_CUSTO_PEDIDOS " & Variaveis.Codigo_Pesquisado)
+                Call ConexaoBd.CnBanco.Execute("EXEC SP_TOTAL_PEDIDOS " & Variaveis.Codigo_Pesquisado)
+            End If
 
             ' Calcular Impostos Cabeçalho
             Call Funcoes.Verifica_Regra_Impostos(Me, Cod_Pedido, 3)
