@@ -5,9 +5,10 @@ Partial Public Class frm_Ordem_Servico_Simplificado
 
     Private Function Busca_UF_Cliente_Pedidos(ByVal Cd_Lancamento As Long) As String
 
+        Dim Rst_Pesquisa As New ADODB.Recordset
+
         Try
 
-            Dim Rst_Pesquisa As New ADODB.Recordset
             Dim Ds_Sql As String = ""
 
             With Rst_Pesquisa
@@ -31,15 +32,20 @@ Partial Public Class frm_Ordem_Servico_Simplificado
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Busca_UF_Cliente_Pedidos = ""
+        Finally
+            If (Rst_Pesquisa.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then
+                Rst_Pesquisa.Close()
+            End If
         End Try
 
     End Function
 
     Private Function Busca_UF_Filial_Pedidos(ByVal Cd_Lancamento As Long) As String
 
+        Dim Rst_Pesquisa As New ADODB.Recordset
+
         Try
 
-            Dim Rst_Pesquisa As New ADODB.Recordset
             Dim Ds_Sql As String = ""
 
             With Rst_Pesquisa
@@ -62,6 +68,10 @@ Partial Public Class frm_Ordem_Servico_Simplificado
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Busca_UF_Filial_Pedidos = ""
+        Finally
+            If (Rst_Pesquisa.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then
+                Rst_Pesquisa.Close()
+            End If
         End Try
 
     End Function
@@ -225,7 +235,9 @@ Partial Public Class frm_Ordem_Servico_Simplificado
                     Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst_Busca_Vendedor_Indicador, Ds_Sql)
                     Ds_Sql = String.Empty
 
-                    lbl_Vendedor_Indicador_Venda.Text = Rst_Busca_Vendedor_Indicador.Fields("DS_ENTIDADE").Value
+                    If Rst_Busca_Vendedor_Indicador.RecordCount > 0 Then
+                        lbl_Vendedor_Indicador_Venda.Text = Rst_Busca_Vendedor_Indicador.Fields("DS_ENTIDADE").Value
+                    End If
 
                     Rst_Busca_Vendedor_Indicador.Close()
                     Rst_Busca_Vendedor_Indicador = Nothing
