@@ -60,6 +60,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
             If myBanco.RecordCount > 0 Then
                 MsgBox("Atenção Orçamento-Dav já gerado com esse pedido!" & vbNewLine &
                        "Código do Lançamento do Orçamento: " & myBanco.Fields("CD_ORCAMENTO").Value, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, My.Application.Info.Title)
+                myBanco.Close()
                 Exit Sub
             End If
 
@@ -446,7 +447,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
                                 .Fields("DS_UNIDADE").Value = "SV"
                                 .Fields("DT_CADASTRO").Value = Funcoes.Busca_DataHora_Servidor(1)
                                 .Fields("DT_ATUALIZACAO").Value = Funcoes.Busca_DataHora_Servidor(1)
-                                .Fields("AL_ISS").Value = If(txt_Al_ISS.Text <> "", Replace(CStr(CDbl(txt_Al_ISS.Text)), ",", "."), 0)
+                                .Fields("AL_ISS").Value = If(txt_Al_ISS.Text <> "", CDbl(txt_Al_ISS.Text), 0)
                                 .Fields("NR_QUANTIDADE").Value = rs_servicos_agrupada.Fields("NR_QUANTIDADE").Value
                                 .Fields("VL_UNITARIO").Value = rs_servicos_agrupada.Fields("VL_UNITARIO").Value
                                 .Fields("VL_TOTAL").Value = rs_servicos_agrupada.Fields("NR_QUANTIDADE").Value * rs_servicos_agrupada.Fields("VL_UNITARIO").Value
@@ -519,6 +520,9 @@ Partial Public Class frm_Ordem_Servico_Simplificado
                         End While
                     End If
 
+                    If rs_busca.State = ADODB.ObjectStateEnum.adStateOpen Then
+                        rs_busca.Close()
+                    End If
                     rs_busca = Nothing
                     rs_servicos_agrupada.Close()
                     rs_servicos_agrupada = Nothing
