@@ -90,10 +90,10 @@ Partial Public Class frm_Ordem_Servico_Simplificado
 
 
     Private Sub Busca_Natureza(Cod_Servico As Long, ByRef Cod_CME As String, ByRef Ds_CME As String)
+        Dim Rst As New ADODB.Recordset
         Try
             If Not IsNumeric(Cod_Servico) Then Exit Sub
             Dim Sql As String = ""
-            Dim Rst As New ADODB.Recordset
             Dim Rst0 As ADODB.Recordset
             Dim Rst1 As ADODB.Recordset
 
@@ -129,6 +129,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
                         End If
                     End If
                 End If
+                If .State <> ADODB.ObjectStateEnum.adStateClosed Then .Close()
 
             End With
 
@@ -206,6 +207,8 @@ Partial Public Class frm_Ordem_Servico_Simplificado
 
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            If Rst IsNot Nothing AndAlso Rst.State <> ADODB.ObjectStateEnum.adStateClosed Then Rst.Close()
         End Try
     End Sub
 
