@@ -16,6 +16,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
     ''' commit.
     ''' </summary>
     Private Sub Copiar_Registro()
+        Dim Rst As ADODB.Recordset = Nothing
         Try
             Dim Ds_Mensagem As String
             Dim Nr_Codigo_Status As String = ""
@@ -175,7 +176,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
             GravarMD5($"CD_ORDEM = {Variaveis.Codigo_Pesquisado}", "TBL_ORDEM_SERVICO", "")
             ' One recordset is reused for every section, so each section closes it before
             ' reopening it with its own query.
-            Dim Rst As New ADODB.Recordset
+            Rst = New ADODB.Recordset
             Rst.ActiveConnection = CnBanco
             ' 3 is adUseClient. A client-side cursor gives a real RecordCount for the checks
             ' below; a server-side forward-only cursor can report -1.
@@ -550,11 +551,11 @@ Partial Public Class frm_Ordem_Servico_Simplificado
             pagamentoFatura.CopiarPagamentos(OrigemPagamento.OrdemServico, CInt(Variaveis.Codigo_Pesquisado), False)
 
             'Gera MD5 Proveniente de Copia de Registro
-            GravarMD5($"CD_ORDEM = {lbl_Cod.Text}", "TBL_ORDEM_SERVICO", "")
-            ' These MD5 calls use lbl_Cod, so they are written for the source order, not for the
-            ' copy.
-            GravarMD5($"CD_ORDEM = {lbl_Cod.Text}", "TBL_ORDEM_SERVICO_ITENS", "")
-            GravarMD5($"CD_ORDEM = {lbl_Cod.Text}", "TBL_ORDEM_SERVICO_SERVICOS", "")
+            GravarMD5($"CD_ORDEM = {Variaveis.Codigo_Pesquisado}", "TBL_ORDEM_SERVICO", "")
+            ' These MD5 calls use the new order code, so they are written for the copy, after
+            ' its children and totals exist.
+            GravarMD5($"CD_ORDEM = {Variaveis.Codigo_Pesquisado}", "TBL_ORDEM_SERVICO_ITENS", "")
+            GravarMD5($"CD_ORDEM = {Variaveis.Codigo_Pesquisado}", "TBL_ORDEM_SERVICO_SERVICOS", "")
 
             'Finalizando... Informar ao usuário.
             MsgBox("Cópia Efetuada com Sucesso!", vbInformation, My.Application.Info.Title)
@@ -567,6 +568,10 @@ Partial Public Class frm_Ordem_Servico_Simplificado
             ' Cancelling is wrapped in its own Try because the error may have come before
             ' Transacao_Iniciar or after Transacao_Finalizar, when there may be nothing to cancel.
             ' A failure there must not hide the original error reported by Trata_Erros.
+            Try
+                If Rst IsNot Nothing AndAlso Rst.State = 1 Then Rst.Close()
+            Catch
+            End Try
             Try
                 Transacao_Cancelar(Me)
             Catch
