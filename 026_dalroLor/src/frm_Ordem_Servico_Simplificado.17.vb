@@ -424,7 +424,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
                                                     '-----------------------------------------------------------------------------------------------------------------------------------
                                                     frm_Principal.st_Status.Text = "Aguarde... Buscando Custo Médio do Produto - " & .Fields("CD_MATERIAL_FICHA_TECNICA").Value
                                                     Application.DoEvents()
-                                                    Dim Custo As String = Replace(Busca_CustoMedio(.Fields("CD_MATERIAL_FICHA_TECNICA").Value, Codigo_Filial), ",", ".")
+                                                    Dim Custo As String = Busca_CustoMedio(.Fields("CD_MATERIAL_FICHA_TECNICA").Value, Codigo_Filial)
                                                     '----------------------------------------------------------------------------------------------------------------------------------------
                                                     '---------------------------------------------------------------------------------------------------------------------------
                                                     frm_Principal.st_Status.Text = "Aguarde... Importando Produto - " & .Fields("CD_MATERIAL_FICHA_TECNICA").Value
