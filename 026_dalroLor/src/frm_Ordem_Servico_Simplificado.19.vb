@@ -320,6 +320,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
                 Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, RsItens, Strg_SQL)
                 Strg_SQL = String.Empty
                 With RsItens
+                    Try
                     If .RecordCount = 0 Then
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_PrEntrega, "Nenhum Prazo de Entrega com este Código.", Windows.Forms.ErrorIconAlignment.MiddleLeft)
                         ' An unknown code keeps focus in the field until it is corrected.
@@ -333,7 +334,9 @@ Partial Public Class frm_Ordem_Servico_Simplificado
                         txt_DtEntrega.Text = Format(CDate(txt_DtEmissao.Text).AddDays(.Fields("NR_DIAS").Value), "dd/MM/yyyy")
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_PrEntrega, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
                     End If
+                    Finally
                     .Close()
+                    End Try
                 End With
                 RsItens = Nothing
             Else
