@@ -241,6 +241,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
                 lbl_Moeda.Text = MoedaCliente.Ds_Moeda_Singular
 
             Else
+                MoedaCliente = New dalroLor.Financeiro.Moedas.Moeda()
                 txt_Moeda.Text = ""
                 lbl_Moeda.Text = ""
 
