@@ -195,6 +195,9 @@ Partial Public Class frm_Ordem_Servico_Simplificado
                 GravarMD5(String.Format("CD_ORDEM = {0}", lbl_Cod.Text), "TBL_ORDEM_SERVICO", "")
 
             Else
+                'GRAVA - MD5
+                GravarMD5(String.Format("CD_ORDEM = {0}", lbl_Cod.Text), "TBL_ORDEM_SERVICO", "")
+
                 MsgBox("ORDEM DE SERVIÇO FINALIZADA COM SUCESSO!", MsgBoxStyle.Information, My.Application.Info.Title)
                 Codigo_Pesquisado = lbl_Cod.Text
                 Call Localizar()
