@@ -81,6 +81,8 @@ Partial Public Class frm_Ordem_Servico_Simplificado
             Dim vDsUF_Empresa As String = frm_Principal.st_UF.Text
             Dim vDs_CME As String = ""
             Dim vCd_CME As String = ""
+            Dim vCd_CME_TipoDoc As String = ""
+            Dim vDs_CME_TipoDoc As String = ""
 
             frm_Principal.st_Status.Text = "Aguarde... Verificando Vinculo da Ordem de Serviço com Outra Nota Fiscal."
 
@@ -210,8 +212,8 @@ Partial Public Class frm_Ordem_Servico_Simplificado
             Application.DoEvents()
 
 
-            vCdCarteira = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "CD_CARTEIRA", "TBL_TIPO_DOCUMENTOS", "CD_TIPODOCUMENTO = " & Me.Cod_Tipo_Doc_Devolucao, "", "")
-            vCdFrmPgto = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "CD_FORMA_PAGAMENTO", "TBL_TIPO_DOCUMENTOS", "CD_TIPODOCUMENTO = " & Me.Cod_Tipo_Doc_Devolucao, "", "")
+            vCdCarteira = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "CD_CARTEIRA", "TBL_TIPO_DOCUMENTOS", "CD_TIPODOCUMENTO = " & Me.Cod_Tipo_Doc_Entrada, "", "")
+            vCdFrmPgto = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "CD_FORMA_PAGAMENTO", "TBL_TIPO_DOCUMENTOS", "CD_TIPODOCUMENTO = " & Me.Cod_Tipo_Doc_Entrada, "", "")
 
             Dim Cd_Carteira As Long
 
@@ -301,6 +303,9 @@ Partial Public Class frm_Ordem_Servico_Simplificado
 
                 rsTipoDoc.Close()
 
+                vCd_CME_TipoDoc = vCd_CME
+                vDs_CME_TipoDoc = vDs_CME
+
                 rsTipoDoc = Nothing
 
                 rsConsulta = New ADODB.Recordset
@@ -341,6 +346,9 @@ Partial Public Class frm_Ordem_Servico_Simplificado
                     Do While Not rsMateriais.EOF
 
                         If rsMateriais.Fields("X_SERVICO").Value = False Then
+                            vCd_CME = vCd_CME_TipoDoc
+                            vDs_CME = vDs_CME_TipoDoc
+
                             If Not IsNumeric(vCd_CME) Then
                                 vCd_CME = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "CD_CME", "TMP_IMPORTAR_LANCAMENTOS", "CD_MATERIAL = " & rsMateriais.Fields("CD_MATERIAL").Value & " AND CD_IMPORTACAO = " & rsMateriais.Fields("CD_IMPORTACAO").Value & " AND CD_ITEM = " & rsMateriais.Fields("CD_ITEM").Value & " AND CD_USUARIO = " & Variaveis.Codigo_Usuario, "", "")
 
@@ -611,10 +619,6 @@ Partial Public Class frm_Ordem_Servico_Simplificado
             CnBanco.Execute("EXEC SP_RATEIO_CUSTO_NOTAS_EMITIDAS " & vCdNota & ", -1 ")
 
             CnBanco.Execute("EXEC SP_TOTAL_NOTAS_EMITIDAS " & vCdNota)
-
-            'GRAVA RATEIO ORDEM SERVIÇO
-            CnBanco.Execute(String.Format("EXEC SP_RATEIO_CUSTO_NOTAS_EMITIDAS {0}, -1 ", Codigo_Pesquisado))
-            CnBanco.Execute("EXEC SP_TOTAL_NOTAS_EMITIDAS " & Codigo_Pesquisado)
 
             GravarMD5(String.Format("CD_NOTA = {0}", vCdNota), "TBL_NOTAS_EMITIDAS", "")
 
