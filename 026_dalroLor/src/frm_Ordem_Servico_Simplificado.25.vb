@@ -295,6 +295,8 @@ Partial Public Class frm_Ordem_Servico_Simplificado
                 Rst = Nothing
 
                 '-----------------------------------------------
+                Dim Doc_Cod_CME As String = F_Cod_CME
+                Dim Doc_Cod_CMP As String = F_Cod_CMP
                 Dim Rs_Tmp_Itens_Nota_Fiscal As New Recordset
                 Dim Rs_Mat_Item As New Recordset
                 '-----------------------------------------------
@@ -327,6 +329,8 @@ Partial Public Class frm_Ordem_Servico_Simplificado
                     Rst.MoveFirst()
 
                     Do While Not Rst.EOF
+                        F_Cod_CME = Doc_Cod_CME
+                        F_Cod_CMP = Doc_Cod_CMP
                         '--------------------------------------------------------------
                         If Rs_Tmp_Itens_Nota_Fiscal.Fields("X_SERVICO").Value = False Then
                             '--------------------------------------------------------------
@@ -408,6 +412,9 @@ Partial Public Class frm_Ordem_Servico_Simplificado
                         '----------------------------------------------------------------------------------------------------------------------------
                         Al_PIS = 0
                         Al_COFINS = 0
+                        F_ICMS_ST = 0
+                        Al_Margem = 0
+                        PR_Reducao = 0
                         '--------------------------------------------------------------
                         If Rs_Tmp_Itens_Nota_Fiscal.Fields("X_SERVICO").Value = False Then
                             '---------------------------------------------------------------------
@@ -659,9 +666,6 @@ Partial Public Class frm_Ordem_Servico_Simplificado
             '------------------------------------------------------------------------
             ConexaoBd.CnBanco.Execute("EXEC SP_RATEIO_CUSTO_NOTAS_EMITIDAS " & Lancamento & ", -1 ")
             ConexaoBd.CnBanco.Execute("EXEC SP_TOTAL_NOTAS_EMITIDAS " & Lancamento)
-            '----------------------------
-            ConexaoBd.CnBanco.Execute("EXEC SP_RATEIO_CUSTO_NOTAS_EMITIDAS " & Variaveis.Codigo_Pesquisado & ", -1 ")
-            ConexaoBd.CnBanco.Execute("EXEC SP_TOTAL_NOTAS_EMITIDAS " & Variaveis.Codigo_Pesquisado)
             '------------------------------------------------------------------------
             GravarMD5(String.Format("CD_NOTA = {0}", Lancamento), "TBL_NOTAS_EMITIDAS", "")
             '------------------------------------------------------------------------
