@@ -154,6 +154,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
                     ElseIf .RecordCount = 1 Then
                         Ls_Msg = "IMPOSSÍVEL EXCLUIR!" & vbNewLine & vbNewLine & "Ordem de Serviço já Faturada no Lançamento de Venda Número: " & .Fields("CD_LANCAMENTO").Value
                     End If
+                    If .State = 1 Then .Close()
                 End With
 
                 If Trim(Ls_Msg) <> "" Then
@@ -176,6 +177,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
                     ElseIf .RecordCount = 1 Then
                         Ls_Msg = "IMPOSSÍVEL EXCLUIR!" & vbNewLine & vbNewLine & "Ordem de Serviço já Vinculada nos Pedidos de Venda Número: " & .Fields("CD_PEDIDO").Value
                     End If
+                    If .State = 1 Then .Close()
                 End With
 
                 'Traz o CD_Orcamento para verificação
@@ -216,6 +218,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
                             .MoveNext()
                         End While
                     End If
+                    If .State = 1 Then .Close()
                 End With
 
                 If Trim(Ls_Msg) <> "" Then
