@@ -166,10 +166,12 @@ Partial Public Class frm_Ordem_Servico_Simplificado
                 If Not IsDBNull(.Fields("CD_MOEDA").Value) Then
                     '-------> Carrega a Moeda
                     MoedaCliente = Financeiro.Moedas.Moeda.CarregarMoeda(.Fields("CD_MOEDA").Value, Me.Vl_Cotacao)
-                    ' The rate stored with the order replaces the one given to CarregarMoeda. CDbl
-                    ' throws if VL_COTACAO is NULL while CD_MOEDA is set.
-                    MoedaCliente.Vl_Ultima_Cotacao = CDbl(.Fields("VL_COTACAO").Value)
-                    Vl_Cotacao = CDbl(.Fields("VL_COTACAO").Value)
+                    ' The rate stored with the order replaces the one given to CarregarMoeda. When
+                    ' VL_COTACAO is not numeric, the rate from CarregarMoeda is kept.
+                    If IsNumeric(.Fields("VL_COTACAO").Value) Then
+                        MoedaCliente.Vl_Ultima_Cotacao = CDbl(.Fields("VL_COTACAO").Value)
+                        Vl_Cotacao = CDbl(.Fields("VL_COTACAO").Value)
+                    End If
                     txt_Moeda.Text = MoedaCliente.Cd_Moeda
                     lbl_Moeda.Text = MoedaCliente.Ds_Moeda_Singular
                 End If
