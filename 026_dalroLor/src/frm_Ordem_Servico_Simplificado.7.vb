@@ -217,6 +217,9 @@ Partial Public Class frm_Ordem_Servico_Simplificado
 
     Private Sub Get_Aliquota_Impostos(Cd_CME As String, Cd_Servico As String)
 
+        Dim Rst_CME As New ADODB.Recordset
+        Dim TbAliq_Imp As Recordset = Nothing
+
         Try
             Dim X_INSS As Boolean = False
             Dim X_IRRF As Boolean = False
@@ -227,7 +230,6 @@ Partial Public Class frm_Ordem_Servico_Simplificado
             Aliquota_CSLL = 0
 
             Dim SQL As String
-            Dim Rst_CME As New ADODB.Recordset
             With Rst_CME
                 .ActiveConnection = CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -257,8 +259,6 @@ Partial Public Class frm_Ordem_Servico_Simplificado
             Rst_CME.Close()
             Rst_CME = Nothing
 
-            Dim TbAliq_Imp As Recordset
-
             TbAliq_Imp = New Recordset
             With TbAliq_Imp
                 .ActiveConnection = CnBanco
@@ -282,7 +282,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
                     'ENTRE NO INSS DO CADASTRO DO SERVICO
                     If Ds_Usuario_Restricao.Tables.Count > 0 Then
                         If Ds_Usuario_Restricao.Tables(0).Rows.Count > 0 Then
-                            If Ds_Usuario_Restricao.Tables(0).Rows(0)("PR_INSS").ToString > 0 Then
+                            If IsNumeric(Ds_Usuario_Restricao.Tables(0).Rows(0)("PR_INSS").ToString) AndAlso Ds_Usuario_Restricao.Tables(0).Rows(0)("PR_INSS").ToString > 0 Then
                                 Aliquota_INSS = Ds_Usuario_Restricao.Tables(0).Rows(0)("PR_INSS").ToString
                             End If
                         End If
@@ -296,7 +296,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
                     'ENTRE NO IRRF DO CADASTRO DO SERVICO
                     If Ds_Usuario_Restricao.Tables.Count > 0 Then
                         If Ds_Usuario_Restricao.Tables(0).Rows.Count > 0 Then
-                            If Ds_Usuario_Restricao.Tables(0).Rows(0)("PR_IRRF").ToString > 0 Then
+                            If IsNumeric(Ds_Usuario_Restricao.Tables(0).Rows(0)("PR_IRRF").ToString) AndAlso Ds_Usuario_Restricao.Tables(0).Rows(0)("PR_IRRF").ToString > 0 Then
                                 Aliquota_IRRF = Ds_Usuario_Restricao.Tables(0).Rows(0)("PR_IRRF").ToString
                             End If
                         End If
@@ -316,6 +316,9 @@ Partial Public Class frm_Ordem_Servico_Simplificado
         Catch Ex As Exception
             Trata_Erros(Ex.Message + vbNewLine &
                         "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
+        Finally
+            If Rst_CME IsNot Nothing AndAlso Rst_CME.State = ObjectStateEnum.adStateOpen Then Rst_CME.Close()
+            If TbAliq_Imp IsNot Nothing AndAlso TbAliq_Imp.State = ObjectStateEnum.adStateOpen Then TbAliq_Imp.Close()
         End Try
 
     End Sub
