@@ -904,6 +904,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
 
             strCodLancamentoNotas = rsLcto.Fields("CD_LANCAMENTO").Value
 
+            rsLcto.Close()
             rsLcto = Nothing
 
             Dim docCount As String = ""
@@ -912,12 +913,6 @@ Partial Public Class frm_Ordem_Servico_Simplificado
             Dim rst_Busca2 As ADODB.Recordset
 
             If IsNumeric(strCodLancamentoNotas) Then
-
-                If utilizaPlacaKmObsOS Then
-                    Dim obsNF As String = Funcoes.BuscarPlacaKmOrdemServico(CInt(lbl_Cod.Text))
-                    ConexaoBd.CnBanco.Execute(String.Format("UPDATE TBL_NOTAS_FATURAMENTO SET DS_OBS = '{0}' WHERE CD_ORCAMENTO = {1}", Replace(UtilitarioTexto.RemoverAcentos(obsNF, Nothing), "'", "''"), strCodLancamentoNotas))
-                    Call GravarMD5(String.Format("CD_LANCAMENTO = {0}", strCodLancamentoNotas), "TBL_NOTAS_FATURAMENTO", "")
-                End If
 
                 'CARREGAR OS PRODUTOS E SERVIÇOS DOS ORÇAMENTOS SELECIONADOS
                 rs2 = New ADODB.Recordset
@@ -1032,7 +1027,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
                                             If Not IsDBNull(.Fields("CD_CME_DUF").Value) Then
                                                 Cd_CME = .Fields("CD_CME_DUF").Value
                                             Else
-                                                Cd_CME = retornarValorConsulta(Of Integer)($"SELECT CD_CME_FUF FROM TBL_MATERIAIS_SUBGRUPO WHERE CD_SUBGRUPO = {rst_Busca2.Fields("CD_SUBGRUPO").Value}", 0, False)
+                                                Cd_CME = retornarValorConsulta(Of Integer)($"SELECT CD_CME_DUF FROM TBL_MATERIAIS_SUBGRUPO WHERE CD_SUBGRUPO = {rst_Busca2.Fields("CD_SUBGRUPO").Value}", 0, False)
                                                 If Cd_CME = 0 Then Cd_CME = retornarValorConsulta(Of Integer)($"SELECT CD_CME_DUF FROM TBL_EMPRESAS_FILIAIS WHERE CD_FILIAL = {Codigo_Filial}", 0, False)
                                             End If
                                         End If
@@ -1398,8 +1393,10 @@ Partial Public Class frm_Ordem_Servico_Simplificado
             ConexaoBd.CnBanco.Execute("EXEC SP_RATEIO_CUSTO_NOTAS_FATURAMENTO " & strCodLancamentoNotas)
             ConexaoBd.CnBanco.Execute("EXEC SP_TOTAL_NOTAS_FATURAMENTO " & strCodLancamentoNotas)
 
-            ConexaoBd.CnBanco.Execute("EXEC SP_RATEIO_CUSTO_NOTAS_FATURAMENTO " & Codigo_Pesquisado)
-            ConexaoBd.CnBanco.Execute("EXEC SP_TOTAL_NOTAS_FATURAMENTO " & Codigo_Pesquisado)
+            If X_Forma_Faturamento = 1 AndAlso Codigo_Pesquisado > 0 Then
+                ConexaoBd.CnBanco.Execute("EXEC SP_RATEIO_CUSTO_NOTAS_FATURAMENTO " & Codigo_Pesquisado)
+                ConexaoBd.CnBanco.Execute("EXEC SP_TOTAL_NOTAS_FATURAMENTO " & Codigo_Pesquisado)
+            End If
 
             Verifica_Regra_Impostos(Me, strCodLancamentoNotas, 1)
 
