@@ -181,12 +181,12 @@ Partial Public Class frm_Outras_Notas
                            " CD_ENTIDADE = " & Val(txt_Entidade.Text),
                            "", "").Length > 0 Then
 
-                        ' "And" does not short-circuit. The CPF/CNPJ lookup and Substring run even
-                        ' when the origin is not 2. A stripped document shorter than 11 characters
+                        ' "AndAlso" short-circuits. The CPF/CNPJ lookup and Substring only run
+                        ' when the origin is 2. A stripped document shorter than 11 characters
                         ' makes Substring throw.
                         If retornarValorConsulta(Of Integer)(
                             $"SELECT CD_ORIGEM_DADOS FROM TBL_NOTAS_EMITIDAS WHERE CD_NOTA = {Val(txt_Codigo.Text)}",
-                            0, False) = 2 And
+                            0, False) = 2 AndAlso
                             Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "NR_CPFCNPJ", "TBL_ENTIDADES",
                                " CD_ENTIDADE = " & Val(txt_Entidade.Text),
                                "", "").ToString().Replace("/", "").Replace(".", "").Replace("-", "").Substring(0,
