@@ -183,7 +183,7 @@ Partial Public Class frm_Outras_Notas
                             ' Trim removes only whitespace, so a text ending in "..., 12345, " is
                             ' stored as "..., 12345," with the comma kept. Doubling single quotes
                             ' keeps a name such as D'AVILA from ending the T-SQL literal.
-                            ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO SET DS_OBS = '" & Texto.Trim.Replace("'", "''") & "' " &
+                            ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO SET DS_OBS = ISNULL(DS_OBS + ' ', '') + '" & Texto.Trim.Replace("'", "''") & "' " &
                                                       "WHERE (CD_LANCAMENTO = " & Codigo_NF_Venda_Ordem & ")")
                         Else
 
@@ -224,6 +224,7 @@ Partial Public Class frm_Outras_Notas
                         '-------------------------------------------------------------------------------------------
                         '-- EMITENTE:
                         '-------------------------------------------------------------------------------------------
+                        Texto = ""
                         If Not IsDBNull(.Fields("DS_CLIENTE").Value) Then
                             Texto = "EMITENTE: " & .Fields("DS_CLIENTE").Value & ", "
                         End If
