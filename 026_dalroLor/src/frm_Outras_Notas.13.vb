@@ -87,9 +87,12 @@ Partial Public Class frm_Outras_Notas
             If .RecordCount > 0 Then
                 Dim Transferencia As Boolean = False
                 Dim Valor_Financeiro_NF_Venda As Double = 0
-                ' Only the first row of the grouped result is read, which is the sum for one
-                ' account and history pair.
-                Valor_Financeiro_NF_Venda = .Fields("VL_ENTRADA").Value
+                ' The rows of the grouped result are added up, one sum per account and history
+                ' pair.
+                Do While Not .EOF
+                    Valor_Financeiro_NF_Venda += CDbl(.Fields("VL_ENTRADA").Value)
+                    .MoveNext()
+                Loop
 
                 'Verifica o lançamento de devolução de cliente para fazer a diferença do valor do 
                 'documento como valor financeiro
@@ -111,7 +114,7 @@ Partial Public Class frm_Outras_Notas
                              "X_SOMA_FRETE_ADIANTAMENTO", "TBL_TIPO_DOCUMENTOS",
                              "CD_TIPODOCUMENTO = " & CLng(txt_TipoDoc.Text), "", "")) Then
                             'Gera o adiantamento
-                            Call Gera_Adiantamento_Devolucao(strCodigoLancamento, (.Fields("VL_ENTRADA").Value + valorEntrAdiantamento) - CDbl(Me.txt_VlFrete_FOB.Text), "",
+                            Call Gera_Adiantamento_Devolucao(strCodigoLancamento, (Valor_Financeiro_NF_Venda + valorEntrAdiantamento) - CDbl(Me.txt_VlFrete_FOB.Text), "",
                                                              Cod_Conta_Corrente_Devolucacao, "", True, Tipo_Devolucao_Cliente_Fornecedor)
                             ' The refund for a customer return is cash entries plus advance
                             ' payments minus FOB freight. For example, entries 800, advance 200
@@ -120,7 +123,7 @@ Partial Public Class frm_Outras_Notas
                             Transferencia = True
                         Else
                             'Gera o adiantamento
-                            Call Gera_Adiantamento_Devolucao(strCodigoLancamento, (.Fields("VL_ENTRADA").Value + valorEntrAdiantamento) - CDbl(Me.txt_VlFrete_NF.Text) - CDbl(Me.txt_VlFrete_FOB.Text), "",
+                            Call Gera_Adiantamento_Devolucao(strCodigoLancamento, (Valor_Financeiro_NF_Venda + valorEntrAdiantamento) - CDbl(Me.txt_VlFrete_NF.Text) - CDbl(Me.txt_VlFrete_FOB.Text), "",
                                                              Cod_Conta_Corrente_Devolucacao, "", True, Tipo_Devolucao_Cliente_Fornecedor)
                             Transferencia = True
                         End If
