@@ -16,6 +16,7 @@ Imports Mivorio.Empresarial.IntegracaoDUIMP
 Imports Mivorio.Empresarial.Negocios.Estoques
 Imports dalroLor.ConfiguracaoTelaFaturamento
 Imports System.Text
+Imports System.Text.RegularExpressions
 Imports Mivorio.Empresarial.IntegracaoDUIMP.Duimp
 Imports Mivorio.Empresarial.Repositorio.Diversos
 Imports Mivorio.Empresarial.DBO
@@ -53,16 +54,17 @@ Partial Public Class frm_Outras_Notas
                       0,
                       X_Rs_Recordset,
                       X_Select)
+            Try
             X_Select = ""
             If X_Rs.RecordCount > 0 Then
                 X_OBS_Formatada = ""
                 'Se for na primeira digitação ele vai gerar as mensagens com as OBS já inclusa as quantidades
                 If Trim(txt_OBS.Text) <> "" Then
                     X_OBS_Formatada = txt_OBS.Text
-                    X_OBS_Formatada = Replace(X_OBS_Formatada, " Valor Pis: " & Format(CDbl(X_Rs.Fields("VL_PIS").Value), "Standard"), "")
-                    X_OBS_Formatada = Replace(X_OBS_Formatada, " Valor Cofins: " & Format(CDbl(X_Rs.Fields("VL_COFINS").Value), "Standard"), "")
-                    X_OBS_Formatada = Replace(X_OBS_Formatada, " Valor Outras: " & Format(CDbl(X_Rs.Fields("VL_OUTRAS").Value), "Standard"), "")
-                    X_OBS_Formatada = Replace(X_OBS_Formatada, " Valor FCP ICMS: " & Format(CDbl(X_Rs.Fields("VL_FCP_ICMS").Value), "Standard"), "")
+                    X_OBS_Formatada = Regex.Replace(X_OBS_Formatada, " Valor Pis: -?[\d.,]*\d", "")
+                    X_OBS_Formatada = Regex.Replace(X_OBS_Formatada, " Valor Cofins: -?[\d.,]*\d", "")
+                    X_OBS_Formatada = Regex.Replace(X_OBS_Formatada, " Valor Outras: -?[\d.,]*\d", "")
+                    X_OBS_Formatada = Regex.Replace(X_OBS_Formatada, " Valor FCP ICMS: -?[\d.,]*\d", "")
                 End If
                 'Preechendo ICMS_INDIVIDUAL
                 X_OBS_Formatada = X_OBS_Formatada &
@@ -85,9 +87,11 @@ Partial Public Class frm_Outras_Notas
                                             "WHERE CD_NOTA = " & lbl_Cod.Text)
                 GravarMD5(String.Format("CD_NOTA = {0}", lbl_Cod.Text), "TBL_NOTAS_EMITIDAS", "")
             End If
-            X_Rs_Recordset.Close()
+            Finally
+            Fechar_Recordset(X_Rs_Recordset)
             X_Rs_Recordset = Nothing
             X_Rs = Nothing
+            End Try
         End If
 #End Region
     End Function
@@ -295,6 +299,7 @@ Partial Public Class frm_Outras_Notas
             GerarPagamento()
 
             If Not ValidarValorPagamentos(Mivorio.Empresarial.Entities.Faturamento.OrigemPagamento.NotaFiscal, Lbl_Cod.Text, ToDecimal(ed_VlTotalNF.Text, 0D) - ToDecimal(ed_VlFunrural.Text, 0D) - ToDecimal(ed_txtValorSenar.Text, 0D)) Then
+                Loading_Fim(False)
                 Return False
             End If
 
@@ -388,6 +393,8 @@ Partial Public Class frm_Outras_Notas
 
             GerarAdiantamentoContraNotaProdutorRural()
 
+            Documento_Fatura = True
+
             Verificar_Serie_Imprime_Fatura(X_NotaFiscal, X_NFe)
 
         Catch ex As Exception
@@ -399,7 +406,7 @@ Partial Public Class frm_Outras_Notas
         End Try
 
         Loading_Fim(False)
-        Return True
+        Return Documento_Fatura
 
     End Function
 
