@@ -435,6 +435,7 @@ Partial Public Class frm_Outras_Notas
                     ' @VL_CUSTO_MEDIO_KARDEX. @VL_CUSTO_MEDIO instead takes the cost chosen by
                     ' Forma_Calculo.
                     Custo_Medio_Sem_Marckup = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, "VL_CUSTO_MEDIO", "TBL_MATERIAIS_KARDEX_CUSTO", "(CD_LANCAMENTO = " & Codigo_Entrada & ") AND (CD_MATERIAL = " & Codigo_Produto & ") AND (CD_ORIGEM = 2)", "", " ORDER BY  CD_CONTADOR DESC ")
+                    If Not IsNumeric(Custo_Medio_Sem_Marckup) Then Custo_Medio_Sem_Marckup = "0"
 
                     ' The kardex token must be replaced before @VL_CUSTO_MEDIO, because that name
                     ' is a prefix of @VL_CUSTO_MEDIO_KARDEX. In the other order the shorter token
@@ -481,7 +482,7 @@ Partial Public Class frm_Outras_Notas
                                 If Not IsNumeric(Aliquota_Lucro_Minimo) Then Aliquota_Lucro_Minimo = "0"
 
                                 If Aliquota_Lucro_Minimo > 0 Then
-                                    Valor_Minimo_Venda = Valor_Calculo_Markup * (Aliquota_Lucro_Minimo / 100)
+                                    Valor_Minimo_Venda = Custo_Operacao / ((100 - (Aliquota_ICMS_Venda + Aliquota_PIS + Aliquota_Cofins + Aliquota_Despesas_Fixas + Aliquota_Lucro_Minimo)) / 100)
                                 End If
                             End If
 
@@ -869,6 +870,8 @@ Partial Public Class frm_Outras_Notas
                                         Custo_Operacao_Item = Format(Custo_Operacao_Item, "#,#######0.0000000")
                                         Valor_Calculo_Markup = Format(Valor_Calculo_Markup, "#,#######0.0000000")
                                 End Select
+
+                                Executar_Consulta("UPDATE DBO.TBL_TABELA_PRECOS_ITENS SET VL_UNITARIO = ? WHERE CD_ID = ?", Valor_Calculo_Markup, CLng(.Fields("CD_ID").Value))
 
                                 ' VL_CUSTO is the invoice line's operation cost, the same for
                                 ' every table row. It is written only when the flag is on and the
