@@ -100,6 +100,7 @@ Partial Public Class frm_Outras_Notas
 
         Catch ex As Exception
             Call TratarException(ex, System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
+            Throw
         End Try
 
     End Function
