@@ -242,7 +242,7 @@ Partial Public Class frm_Outras_Notas
                     Call Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod.Name, Name, 0, Tb_Auxiliar, Sql)
 
                     Sql = String.Empty
-                    If Not IsDBNull(Tb_Auxiliar!DS_ENTIDADE.Value) Then
+                    If Not Tb_Auxiliar.EOF AndAlso Not IsDBNull(Tb_Auxiliar!DS_ENTIDADE.Value) Then
                         lbl_Transportador.Text = Tb_Auxiliar!DS_ENTIDADE.Value
                     Else
                         lbl_Transportador.Text = ""
@@ -273,7 +273,7 @@ Partial Public Class frm_Outras_Notas
                     Call Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod.Name, Name, 0, Tb_Auxiliar, Sql)
 
                     Sql = String.Empty
-                    If Not IsDBNull(Tb_Auxiliar!DS_ENTIDADE.Value) Then
+                    If Not Tb_Auxiliar.EOF AndAlso Not IsDBNull(Tb_Auxiliar!DS_ENTIDADE.Value) Then
                         lbl_Transportador_Redespacho.Text = Tb_Auxiliar!DS_ENTIDADE.Value
                     Else
                         lbl_Transportador_Redespacho.Text = ""
