@@ -176,6 +176,8 @@ Partial Public Class frm_Outras_Notas
             Dim pagamentoCopia As New PagamentoLancamentoServico(OrigemPagamento.OutrasNotas, TipoPagamento.Receber, CInt(txt_Codigo.Text))
             pagamentoCopia.CopiarPagamentos(OrigemPagamento.OutrasNotas, CInt(Codigo_Pesquisado), False)
 
+            If RSItens.State = 1 Then RSItens.Close()
+
             RSItens = Nothing
 
             RSItens = New Recordset
@@ -206,6 +208,12 @@ Partial Public Class frm_Outras_Notas
                     Me._outrasNotasServico.RecalcularImpostos(Codigo_Pesquisado)
 
                     Verifica_Regra_Impostos(Me, Codigo_Pesquisado, 2)
+
+                End If
+
+                If .State = 1 Then
+
+                    .Close()
 
                 End If
 
