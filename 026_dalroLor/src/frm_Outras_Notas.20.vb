@@ -66,7 +66,7 @@ Partial Public Class frm_Outras_Notas
                 Procedures.Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Entidade, "Código da Entidade é Obrigatório.", ErrorIconAlignment.MiddleLeft)
             End If
 
-            If Me.txt_Entidade.Text <> "" Then
+            If Me.txt_Entidade.Text <> "" AndAlso Not e.Cancel Then
                 _funcoesGenericasEnderecoEntrega.ExibirEnderecoEntrega(Me.txtEnderecoEntrega, Me.lblEnderecoEntrega, Me.btnEnderecoEntrega, Me.pnlEnderecoEntrega, CInt(Me.txt_Entidade.Text), False, Nothing)
             End If
 
@@ -184,10 +184,14 @@ Partial Public Class frm_Outras_Notas
                     Procedures.Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Transportador, "Nenhum Transportador com este Código", ErrorIconAlignment.MiddleLeft)
                     e.Cancel = True
                     Me.txt_Transportador.Focus()
+                    Rst_Transportador.Close()
+                    Rst_Transportador = Nothing
                     Exit Sub
                 Else
                     If Rst_Transportador.Fields("X_ATIVO").Value = 0 Then
                         Procedures.Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Transportador, "Transportador não está ativo", ErrorIconAlignment.MiddleLeft)
+                        Me.lbl_Transportador.Text = ""
+                        e.Cancel = True
                         Me.txt_Transportador.Focus()
                     Else
                         Me.lbl_Transportador.Text = Rst_Transportador.Fields("DS_ENTIDADE").Value
