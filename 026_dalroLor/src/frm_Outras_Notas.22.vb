@@ -88,11 +88,12 @@ Partial Public Class frm_Outras_Notas
 
     Private Sub btn_Nota_Click(sender As Object, e As EventArgs) Handles btn_Nota.Click
 
-        ' Hidden while issuing, and shown again after the note is emitted, when saving is declined
-        ' or when a required reason is missing.
+        ' Hidden while issuing, and shown again after the note is emitted or whenever issuing
+        ' stops early.
         btn_Nota.Visible = False
 
         If Not ValidarTransportadora(txt_Codigo.Text, txt_Transportador.Text) Then
+            btn_Nota.Visible = True
             Exit Sub
         End If
 
@@ -100,6 +101,7 @@ Partial Public Class frm_Outras_Notas
         ControlarEdicaoCamposFormaEmissaoTerceiros()
 
         If Not ValidaRegistroRotinaArmamento() Then
+            btn_Nota.Visible = True
             Exit Sub
         End If
 
@@ -109,6 +111,7 @@ Partial Public Class frm_Outras_Notas
 
             Gravar(0)
             If Not IsNumeric(lbl_Cod.Text) Then
+                btn_Nota.Visible = True
                 Exit Sub
             End If
 
