@@ -117,9 +117,9 @@ Partial Public Class frm_Outras_Notas
 
             AtualizarStatusOrdensCompraFaturamentoNota()
 
-            ' Only the first three characters of the status text are compared, so "100" and "101"
-            ' match whatever description follows them.
-            If Mid(ed_Status_NFE.Text, 1, 3) = "100" OrElse Mid(ed_Status_NFE.Text, 1, 3) = "101" Then
+            ' Only the first three characters of the status text are compared, so "100" matches
+            ' whatever description follows it.
+            If Mid(ed_Status_NFE.Text, 1, 3) = "100" Then
 
                 ' Both the combo index and the purpose code must be 6. CDbl throws on an empty
                 ' purpose field.
