@@ -240,6 +240,7 @@ Partial Public Class frm_Outras_Notas
                 CnBanco.Execute("INSERT INTO dbo.TBL_CONTROLE_ENTREGAS(CD_ENTIDADE, CD_EMPRESA, CD_FILIAL, CD_MATERIAL,     CD_USUARIO,             CD_USUARIOAT,       DS_ORIGEM, CD_TRANSPORTADOR, DS_HISTORICO, DT_LANCAMENTO, NR_DOCUMENTO, NR_QUANTIDADE_CREDITO, VL_LANCAMENTO, NR_QUANTIDADE_VENDIDA, CD_OUTRAS_NOTAS, CD_ID_ITEM) " &
                                 "SELECT                                CD_ENTIDADE, CD_EMPRESA, CD_FILIAL, CD_MATERIAL, " & Codigo_Usuario & ", " & Codigo_Usuario & ", DS_ORIGEM, CD_TRANSPORTADOR, DS_CME,       DT_LANCAMENTO, NR_DOCUMENTO, NR_QUANTIDADE,         VL_LANCAMENTO, NR_QUANTIDADE,         CD_NOTA        , CD_ID      " &
                                 "FROM DBO.SEL_GERA_CONTROLE_ENTREGA_OUTRAS_NOTAS WHERE CD_NOTA = " & CLng(lbl_Cod.Text))
+                frm_Principal.st_Status.Text = "Créditos Gerados com Sucesso."
             Else
                 ' Debits need X_GERA_DEBITO_ENTREGA. Without it no row is written at all.
                 If X_GERA_DEBITO_ENTREGA Then
@@ -247,11 +248,13 @@ Partial Public Class frm_Outras_Notas
                     CnBanco.Execute("INSERT INTO dbo.TBL_CONTROLE_ENTREGAS(CD_ENTIDADE, CD_EMPRESA, CD_FILIAL, CD_MATERIAL,     CD_USUARIO,             CD_USUARIOAT,       DS_ORIGEM, CD_TRANSPORTADOR, DS_HISTORICO, DT_LANCAMENTO, NR_DOCUMENTO, NR_QUANTIDADE_DEBITO, VL_LANCAMENTO, NR_QUANTIDADE_VENDIDA, CD_OUTRAS_NOTAS) " &
                                     "SELECT                                CD_ENTIDADE, CD_EMPRESA, CD_FILIAL, CD_MATERIAL, " & Codigo_Usuario & ", " & Codigo_Usuario & ", DS_ORIGEM, CD_TRANSPORTADOR, DS_CME,       DT_LANCAMENTO, NR_DOCUMENTO, NR_QUANTIDADE_DEBITO, VL_LANCAMENTO, NR_QUANTIDADE,         CD_NOTA         " &
                                     "FROM DBO.SEL_GERA_CONTROLE_ENTREGA_OUTRAS_NOTAS WHERE CD_NOTA = " & CLng(lbl_Cod.Text))
+                    frm_Principal.st_Status.Text = "Débitos Gerados com Sucesso."
+                Else
+                    frm_Principal.st_Status.Text = ""
                 End If
             End If
-            ' This message shows on every path past the first check, including the debit insert
-            ' and the case where nothing was inserted.
-            frm_Principal.st_Status.Text = "Créditos Gerados com Sucesso."
+            ' Each path sets its own message; when nothing was inserted the status bar is
+            ' cleared.
 
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, ex)
