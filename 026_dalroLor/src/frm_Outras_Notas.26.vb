@@ -184,6 +184,7 @@ Partial Public Class frm_Outras_Notas
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Transportador_Redespacho, "Transportador não está ativo", ErrorIconAlignment.MiddleLeft)
                         txt_Transportador_Redespacho.Focus()
                         e.Cancel = True
+                        niCad.Close()
                         Exit Sub
                     Else
                         lbl_Transportador_Redespacho.Text = niCad.Fields("DS_ENTIDADE").Value
