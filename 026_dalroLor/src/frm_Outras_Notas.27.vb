@@ -55,7 +55,7 @@ Partial Public Class frm_Outras_Notas
             ' receives this same column from the query further down.
             frm_Principal.st_Status.Text = "Aguarde... Atualizando Data de Entrada."
             Application.DoEvents()
-            ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_EMITIDAS SET DT_SAIDA = CONVERT(CHAR(8),GETDATE(),112), HR_SAIDA = CONVERT(CHAR(8),GETDATE(),112) " &
+            ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_EMITIDAS SET DT_SAIDA = CONVERT(CHAR(8),GETDATE(),112), HR_SAIDA = CONVERT(CHAR(8),GETDATE(),108) " &
                                       "WHERE (CD_NOTA = " & lbl_Cod.Text & ")")
             Procedures.GravarMD5($"CD_NOTA = {lbl_Cod.Text}", "TBL_NOTAS_EMITIDAS", "")
 
