@@ -170,10 +170,11 @@ Partial Public Class frm_Outras_Notas
 
         If txt_Carteira.Text <> "" Then
 
+            Dim TbCarteira As ADODB.Recordset = Nothing
+
             Try
                 If IsNumeric(txt_Carteira.Text) Then
 
-                    Dim TbCarteira As ADODB.Recordset
                     Dim sql As String
 
 
@@ -215,6 +216,10 @@ Partial Public Class frm_Outras_Notas
 
                 End If
             Catch ex As Exception
+                If TbCarteira IsNot Nothing AndAlso TbCarteira.State = ADODB.ObjectStateEnum.adStateOpen Then
+                    TbCarteira.Close()
+                End If
+                TbCarteira = Nothing
                 Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, ex)
             End Try
 
@@ -228,6 +233,8 @@ Partial Public Class frm_Outras_Notas
     ''' unsaved, locked or unbilled note.
     ''' </summary>
     Private Sub ReprocessarEstoqueDoLançamentoAtualToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ReprocessarEstoqueDoLançamentoAtualToolStripMenuItem.Click
+
+        Dim rsNotas As New ADODB.Recordset
 
         Try
             If Set_Registro_Bloqueado(True, 1, TbNotaEmitida, Me) = True Then
@@ -252,8 +259,6 @@ Partial Public Class frm_Outras_Notas
             frm_Principal.st_Status.Text = "Aguarde... Atualizando Estoque."
             ' Lets the status bar paint the waiting message before the item loop starts.
             Application.DoEvents()
-
-            Dim rsNotas As New ADODB.Recordset
 
             rsNotas.Open(String.Format("SELECT TIPO_DOCUMENTO.CD_OPERACAO, " &
                                                               "CABECALHO.CD_NOTA, " &
@@ -312,6 +317,10 @@ Partial Public Class frm_Outras_Notas
             MsgBox("ESTOQUE REPROCESSADO COM SUCESSO!", vbInformation + vbOKOnly, My.Application.Info.Title)
         Catch ex As Exception
             Trata_Erros($"{ex.Message}{vbNewLine}Natureza do Evento: {Reflection.MethodBase.GetCurrentMethod().Name}", Name, Nothing)
+        Finally
+            If rsNotas.State = ADODB.ObjectStateEnum.adStateOpen Then
+                rsNotas.Close()
+            End If
         End Try
     End Sub
 
@@ -347,6 +356,8 @@ Partial Public Class frm_Outras_Notas
     Private Sub txtDtPrevisaoEntrega_Validating(sender As Object, e As CancelEventArgs) Handles txtDtPrevisaoEntrega.Validating
 
         Try
+            Provider_Erro(frm_Principal.ErrorProvider, txtDtPrevisaoEntrega, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
+
             If Trim(txtDtPrevisaoEntrega.Text) = "" Then
                 Exit Sub
             End If
