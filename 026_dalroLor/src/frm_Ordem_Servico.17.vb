@@ -16,7 +16,7 @@ Partial Public Class frm_Ordem_Servico
 
     Private Function Get_Regra_Consumo_Sem_Tabela(ByVal Cod_Material As String, ByVal Ds_Regra As String, ByVal Nr_Quantidade As String) As String
 
-        Dim Rg_Tabela As ADODB.Recordset
+        Dim Rg_Tabela As ADODB.Recordset = Nothing
 
         Dim Psql_Script As String = String.Empty
 
@@ -113,6 +113,8 @@ Partial Public Class frm_Ordem_Servico
             Get_Regra_Consumo_Sem_Tabela = Nr_Quantidade
 
         Catch ex As Exception
+
+            Fechar_Recordset(Rg_Tabela)
 
             Trata_Erros(ex.Message + vbNewLine +
                         "Natureza do Evento: " +
