@@ -35,7 +35,7 @@ Partial Public Class frm_Ordem_Servico
 
     ''' <summary>
     ''' Sums the appointed total cost of every consumption line of the order. The result stays 0
-    ''' when no row comes back or when an error is caught.
+    ''' when the order has no consumption lines or when an error is caught.
     ''' </summary>
     Private Function BuscarValorCustoTotalApontado(ByVal codigoOrdemProducao As Integer) As Decimal
         BuscarValorCustoTotalApontado = 0
@@ -53,7 +53,7 @@ Partial Public Class frm_Ordem_Servico
                 Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, TbOrdemConsumo, SQL)
                 SQL = String.Empty
 
-                If .RecordCount > 0 Then
+                If .RecordCount > 0 AndAlso Not IsDBNull(.Fields("VL_CUSTO").Value) Then
                     BuscarValorCustoTotalApontado = .Fields("VL_CUSTO").Value
                 End If
 
