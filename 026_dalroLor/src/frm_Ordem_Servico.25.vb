@@ -236,6 +236,8 @@ Partial Public Class frm_Ordem_Servico
                 End With
 
 
+                Dim Cd_CME_Doc As String = Cd_CME
+                Dim DS_CME_Doc As String = DS_CME
                 Dim RstItens As New ADODB.Recordset
 
                 With RstItens
@@ -257,6 +259,8 @@ Partial Public Class frm_Ordem_Servico
 
 
                         If RstItens.Fields("X_SERVICO").Value = False Then
+                            Cd_CME = Cd_CME_Doc
+                            DS_CME = DS_CME_Doc
                             If Not IsNumeric(Cd_CME) Then
 
                                 Cd_CME = Busca_Campo_Tabela(MethodBase.GetCurrentMethod().Name, Me.Name, "CD_CME", "TMP_IMPORTAR_LANCAMENTOS", "CD_MATERIAL = " & RstItens.Fields("CD_MATERIAL").Value & " AND CD_IMPORTACAO = " & RstItens.Fields("CD_IMPORTACAO").Value & " AND CD_ITEM = " & RstItens.Fields("CD_ITEM").Value & " AND CD_USUARIO = " & Codigo_Usuario, "", "")
