@@ -280,7 +280,7 @@ Partial Public Class frm_Ordem_Servico
 
     Private Sub lkb_NFDevolucao_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lkb_NFDevolucao.LinkClicked
         Try
-            If Not IsNumeric(Me.txt_Documento.Text) Then Exit Sub
+            If Not IsNumeric(Me.txt_Documento_Devolucao.Text) Then Exit Sub
 
             ' Single quotes are doubled so the typed number stays inside the SQL string literal.
             Dim X_CodDev As String = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, "CD_NOTA_DEVOLUCAO", "TBL_ORDEM_SERVICO", "NR_DOCUMENTO_DEVOLUCAO = '" & Replace(Me.txt_Documento_Devolucao.Text, "'", "''") & "'", "", "")
