@@ -236,6 +236,9 @@ Partial Public Class frm_Ordem_Servico
     End Function
     Private Sub Get_Aliquota_Impostos(Cd_CME As String, Cd_Servico As String)
 
+        Dim TbGeral_CME As New ADODB.Recordset
+        Dim TbGeral_Impostos As New ADODB.Recordset
+
         Try
 
             Dim X_INSS As Boolean = False
@@ -245,8 +248,6 @@ Partial Public Class frm_Ordem_Servico
             Aliquota_INSS = 0
             Aliquota_IRRF = 0
             Aliquota_CSLL = 0
-
-            Dim TbGeral_CME As New ADODB.Recordset
 
             Dim Selecao As String
 
@@ -282,8 +283,6 @@ Partial Public Class frm_Ordem_Servico
                 TbGeral_CME = Nothing
             End With
 
-            Dim TbGeral_Impostos As New ADODB.Recordset
-
             With TbGeral_Impostos
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -315,9 +314,9 @@ Partial Public Class frm_Ordem_Servico
 
                         If DSet.Tables.Count > 0 AndAlso DSet.Tables(0).Rows.Count > 0 Then
 
-                            ' An empty PR_INSS makes CDbl throw, and the handler runs with only
-                            ' the rates assigned so far. PR_IRRF below behaves the same way.
-                            If CDbl(DSet.Tables(0).Rows(0)("PR_INSS").ToString()) > 0 Then
+                            ' An empty PR_INSS keeps the company rate. PR_IRRF below behaves the
+                            ' same way.
+                            If IsNumeric(DSet.Tables(0).Rows(0)("PR_INSS").ToString()) AndAlso CDbl(DSet.Tables(0).Rows(0)("PR_INSS").ToString()) > 0 Then
 
                                 Aliquota_INSS = DSet.Tables(0).Rows(0)("PR_INSS").ToString()
 
@@ -334,7 +333,7 @@ Partial Public Class frm_Ordem_Servico
 
                         If DSet.Tables.Count > 0 AndAlso DSet.Tables(0).Rows.Count > 0 Then
 
-                            If CDbl(DSet.Tables(0).Rows(0)("PR_IRRF").ToString()) > 0 Then
+                            If IsNumeric(DSet.Tables(0).Rows(0)("PR_IRRF").ToString()) AndAlso CDbl(DSet.Tables(0).Rows(0)("PR_IRRF").ToString()) > 0 Then
 
                                 Aliquota_IRRF = DSet.Tables(0).Rows(0)("PR_IRRF").ToString()
 
@@ -365,6 +364,9 @@ Partial Public Class frm_Ordem_Servico
             End With
 
         Catch Ex As Exception
+
+            Fechar_Recordset(TbGeral_CME)
+            Fechar_Recordset(TbGeral_Impostos)
 
             Trata_Erros(Ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 
@@ -403,7 +405,7 @@ Partial Public Class frm_Ordem_Servico
                 ' zero, and the rate passed in is overwritten.
                 Aliquota_ICMS = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "AL_ICMS_DENTRO_UF", "TBL_MATERIAIS", "CD_MATERIAL = " & Cod_Produto, "", "")
 
-                If Aliquota_ICMS <= 0 Then
+                If Not IsNumeric(Aliquota_ICMS) OrElse Aliquota_ICMS <= 0 Then
 
 
                     If Verifica_UF_Filial_Entidade(Codigo_Filial, txt_Cliente.Text) Then
