@@ -338,7 +338,7 @@ Partial Public Class frm_Contratos_Gestao_Gerar_Nota_Fiscal
                 ' example, with a company rate of 11 and a service rate of 0, the rate stays 11;
                 ' with a service rate of 3.5, it becomes 3.5. CDbl parses with the current
                 ' culture.
-                If CDbl(dataSet.Tables(0).Rows(0)("PR_INSS").ToString()) > 0 Then
+                If IsNumeric(dataSet.Tables(0).Rows(0)("PR_INSS").ToString()) AndAlso CDbl(dataSet.Tables(0).Rows(0)("PR_INSS").ToString()) > 0 Then
                   Al_INSS = CStr(dataSet.Tables(0).Rows(0)("PR_INSS").ToString())
                 End If
               End If
@@ -353,7 +353,7 @@ Partial Public Class frm_Contratos_Gestao_Gerar_Nota_Fiscal
 
             If dataSet.Tables.Count > 0 Then
               If dataSet.Tables(0).Rows.Count > 0 Then
-                If CDbl(dataSet.Tables(0).Rows(0)("PR_IRRF").ToString()) > 0 Then
+                If IsNumeric(dataSet.Tables(0).Rows(0)("PR_IRRF").ToString()) AndAlso CDbl(dataSet.Tables(0).Rows(0)("PR_IRRF").ToString()) > 0 Then
                   Al_IRRF = CStr(dataSet.Tables(0).Rows(0)("PR_IRRF").ToString())
                 End If
               End If

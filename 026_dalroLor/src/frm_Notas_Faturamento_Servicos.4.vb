@@ -542,7 +542,7 @@ Partial Public Class frm_Notas_Faturamento_Servicos
 
                         If ds_Produtos_Configuracoes.Tables.Count > 0 Then
                             If ds_Produtos_Configuracoes.Tables(0).Rows.Count > 0 Then
-                                If ds_Produtos_Configuracoes.Tables.Item(0).Rows(0)("PR_INSS").ToString > 0 Then
+                                If IsNumeric(ds_Produtos_Configuracoes.Tables.Item(0).Rows(0)("PR_INSS").ToString) AndAlso ds_Produtos_Configuracoes.Tables.Item(0).Rows(0)("PR_INSS").ToString > 0 Then
                                     txt_AliquotaINSS.Text = ds_Produtos_Configuracoes.Tables.Item(0).Rows(0)("PR_INSS").ToString
                                 End If
                             End If
@@ -557,7 +557,7 @@ Partial Public Class frm_Notas_Faturamento_Servicos
 
                         If ds_Produtos_Configuracoes.Tables.Count > 0 Then
                             If ds_Produtos_Configuracoes.Tables(0).Rows.Count > 0 Then
-                                If ds_Produtos_Configuracoes.Tables.Item(0).Rows(0)("PR_IRRF").ToString > 0 Then
+                                If IsNumeric(ds_Produtos_Configuracoes.Tables.Item(0).Rows(0)("PR_IRRF").ToString) AndAlso ds_Produtos_Configuracoes.Tables.Item(0).Rows(0)("PR_IRRF").ToString > 0 Then
                                     txt_AliquotaIRRF.Text = ds_Produtos_Configuracoes.Tables.Item(0).Rows(0)("PR_IRRF").ToString
                                 End If
                             End If

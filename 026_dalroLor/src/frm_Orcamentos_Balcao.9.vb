@@ -248,7 +248,7 @@ Partial Public Class frm_Orcamentos_Balcao
                                 ' A positive service rate replaces the company rate. For example,
                                 ' a company rate of 11 with a service rate of 3.5 gives 3.5, while
                                 ' a service rate of 0 keeps 11.
-                                If (CDbl(valorINSS) > 0) Then
+                                If (IsNumeric(valorINSS) AndAlso CDbl(valorINSS) > 0) Then
                                     Aliquota_INSS = dsConfiguracoesServico.Tables(0).Rows(0)("PR_INSS").ToString()
                                 End If
                             End If
@@ -263,7 +263,7 @@ Partial Public Class frm_Orcamentos_Balcao
                         If dsConfiguracoesServico.Tables.Count > 0 Then
                             If dsConfiguracoesServico.Tables(0).Rows.Count > 0 Then
                                 Dim valorIRRF = dsConfiguracoesServico.Tables(0).Rows(0)("PR_IRRF").ToString()
-                                If (CDbl(valorIRRF) > 0) Then
+                                If (IsNumeric(valorIRRF) AndAlso CDbl(valorIRRF) > 0) Then
                                     Aliquota_IRRF = dsConfiguracoesServico.Tables(0).Rows(0)("PR_IRRF").ToString()
                                 End If
                             End If

@@ -73,10 +73,9 @@ Partial Public Class frm_Pedidos_Balcao
 
                         If Ds_Impostos.Tables.Count > 0 Then
                             If Ds_Impostos.Tables(0).Rows.Count > 0 Then
-                                ' A null PR_INSS turns into an empty string, CDbl raises on it,
-                                ' and the rates set so far are left as they are when control
-                                ' reaches the Catch.
-                                If CDbl(Ds_Impostos.Tables(0).Rows(0).Item("PR_INSS").ToString) > 0 Then
+                                ' A null PR_INSS turns into an empty string and keeps the company
+                                ' rate.
+                                If IsNumeric(Ds_Impostos.Tables(0).Rows(0).Item("PR_INSS").ToString) AndAlso CDbl(Ds_Impostos.Tables(0).Rows(0).Item("PR_INSS").ToString) > 0 Then
                                     Aliquota_INSS = Ds_Impostos.Tables(0).Rows(0).Item("PR_INSS").ToString
                                 End If
                             End If
@@ -94,7 +93,7 @@ Partial Public Class frm_Pedidos_Balcao
 
                         If Ds_Impostos.Tables.Count > 0 Then
                             If Ds_Impostos.Tables(0).Rows.Count > 0 Then
-                                If CDbl(Ds_Impostos.Tables(0).Rows(0).Item("PR_IRRF").ToString) > 0 Then
+                                If IsNumeric(Ds_Impostos.Tables(0).Rows(0).Item("PR_IRRF").ToString) AndAlso CDbl(Ds_Impostos.Tables(0).Rows(0).Item("PR_IRRF").ToString) > 0 Then
                                     Aliquota_IRRF = Ds_Impostos.Tables(0).Rows(0).Item("PR_IRRF").ToString
                                 End If
                             End If

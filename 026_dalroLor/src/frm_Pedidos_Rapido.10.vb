@@ -111,7 +111,7 @@ Partial Public Class frm_Pedidos_Rapido
                         Aliquota_INSS = .Fields("PR_INSS_SERVICO").Value
                         ' The override only happens when the service row exists and its PR_INSS
                         ' value compares as greater than zero.
-                        If ds_config.Tables.Count > 0 AndAlso ds_config.Tables(0).Rows.Count > 0 AndAlso ds_config.Tables(0).Rows(0)("PR_INSS").ToString() > 0 Then
+                        If ds_config.Tables.Count > 0 AndAlso ds_config.Tables(0).Rows.Count > 0 AndAlso IsNumeric(ds_config.Tables(0).Rows(0)("PR_INSS").ToString()) AndAlso ds_config.Tables(0).Rows(0)("PR_INSS").ToString() > 0 Then
                             Aliquota_INSS = ds_config.Tables(0).Rows(0)("PR_INSS").ToString()
                         End If
                     End If
@@ -120,7 +120,7 @@ Partial Public Class frm_Pedidos_Rapido
                         Aliquota_IRRF = 0
                     Else
                         Aliquota_IRRF = .Fields("PR_IRRF_SERVICO").Value
-                        If ds_config.Tables.Count > 0 AndAlso ds_config.Tables(0).Rows.Count > 0 AndAlso ds_config.Tables(0).Rows(0)("PR_IRRF").ToString() > 0 Then
+                        If ds_config.Tables.Count > 0 AndAlso ds_config.Tables(0).Rows.Count > 0 AndAlso IsNumeric(ds_config.Tables(0).Rows(0)("PR_IRRF").ToString()) AndAlso ds_config.Tables(0).Rows(0)("PR_IRRF").ToString() > 0 Then
                             Aliquota_IRRF = ds_config.Tables(0).Rows(0)("PR_IRRF").ToString()
                         End If
                     End If

@@ -509,10 +509,9 @@ Partial Public Class frm_Pedidos_Servicos
 
                         If dsMods.Tables.Count > 0 Then
                             If dsMods.Tables(0).Rows.Count > 0 Then
-                                ' An empty PR_INSS or PR_IRRF value becomes "" through ToString,
-                                ' and CDbl("") throws. That ends the method before the remaining
-                                ' rates and ISS are set.
-                                If CDbl(dsMods.Tables(0).Rows(0).Item("PR_INSS").ToString) > 0 Then
+                                ' An empty PR_INSS or PR_IRRF value becomes "" through ToString
+                                ' and keeps the company rate.
+                                If IsNumeric(dsMods.Tables(0).Rows(0).Item("PR_INSS").ToString) AndAlso CDbl(dsMods.Tables(0).Rows(0).Item("PR_INSS").ToString) > 0 Then
                                     Me.txt_AliquotaINSS.Text = dsMods.Tables(0).Rows(0).Item("PR_INSS").ToString
                                 End If
                             End If
@@ -526,7 +525,7 @@ Partial Public Class frm_Pedidos_Servicos
 
                         If dsMods.Tables.Count > 0 Then
                             If dsMods.Tables(0).Rows.Count > 0 Then
-                                If CDbl(dsMods.Tables(0).Rows(0).Item("PR_IRRF").ToString) > 0 Then
+                                If IsNumeric(dsMods.Tables(0).Rows(0).Item("PR_IRRF").ToString) AndAlso CDbl(dsMods.Tables(0).Rows(0).Item("PR_IRRF").ToString) > 0 Then
                                     Me.txt_AliquotaIRRF.Text = dsMods.Tables(0).Rows(0).Item("PR_IRRF").ToString
                                 End If
                             End If
