@@ -177,7 +177,7 @@ Partial Public Class frm_Pedidos_Rapido
 
                 End If
 
-                txt_PrDesconto.Text = (CDbl(txt_VlDesconto.Text) / CDbl(ed_VlProdutos.Text)) * 100
+                txt_PrDesconto.Text = If(CDbl(txt_VlDesconto.Text) = 0, 0.0, (CDbl(txt_VlDesconto.Text) / CDbl(ed_VlProdutos.Text)) * 100)
 
                 Call Formata_Campos()
 
