@@ -4,6 +4,8 @@ Imports Mivorio.Empresarial.Repositorio.PDV
 Partial Public Module Funcoes
     Public Function Get_Regra_Consumo_Sem_Tabela(Cod_Material As String, Ds_Regra As String, Nr_Quantidade As String) As String
         Dim Nr_Quantidade_Calculo As String = Nr_Quantidade
+        Dim rAux As New ADODB.Recordset
+        Dim rAux1 As ADODB.Recordset = Nothing
         Try
             Dim Nr_Largura_Produto As String = CStr(0)
             Dim Nr_Altura_Produto As String = CStr(0)
@@ -16,8 +18,6 @@ Partial Public Module Funcoes
             Dim Nr_Altura_Item As String = CStr(0)
             Dim Nr_Largura_Item As String = CStr(0)
             Dim Sql As String = String.Empty
-            Dim rAux As New ADODB.Recordset
-            Dim rAux1 As ADODB.Recordset
             With rAux
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -72,6 +72,8 @@ Partial Public Module Funcoes
             End With
             Return Nr_Quantidade_Calculo
         Catch Ex As Exception
+            Fechar_Recordset(rAux)
+            Fechar_Recordset(rAux1)
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, "", Nothing)
             Return Nr_Quantidade_Calculo
         End Try

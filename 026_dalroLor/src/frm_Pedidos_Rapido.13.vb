@@ -4,6 +4,8 @@ Partial Public Class frm_Pedidos_Rapido
     Inherits System.Windows.Forms.Form
 
     Private Function Get_Regra_Consumo_Sem_Tabela(Cod_Material As String, Ds_Regra As String, Nr_Quantidade As String) As String
+        Dim Rec_Consulta As New Recordset
+        Dim Rec_Consulta_1 As Recordset = Nothing
         Try
             Dim Nr_Largura_Peso_Produto As String = 0
             Dim Nr_Altura_Peso_Produto As String = 0
@@ -17,7 +19,6 @@ Partial Public Class frm_Pedidos_Rapido
             Dim Nr_Largura_Item As String = 0
 
             Dim Sql As String = String.Empty
-            Dim Rec_Consulta As New Recordset
             With Rec_Consulta
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
@@ -56,7 +57,7 @@ Partial Public Class frm_Pedidos_Rapido
             frm_Principal.st_Status.Text = "Aguarde... Calculando Tabela Consumo Ficha Técnica."
             Application.DoEvents()
 
-            Dim Rec_Consulta_1 As New Recordset
+            Rec_Consulta_1 = New Recordset
             With Rec_Consulta_1
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
@@ -73,6 +74,8 @@ Partial Public Class frm_Pedidos_Rapido
             Get_Regra_Consumo_Sem_Tabela = Nr_Quantidade
 
         Catch ex As Exception
+            Fechar_Recordset(Rec_Consulta)
+            Fechar_Recordset(Rec_Consulta_1)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Get_Regra_Consumo_Sem_Tabela = Nr_Quantidade
         End Try
