@@ -56,7 +56,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
                                                                  "GETDATE(), " &
                                                                  "  GETDATE(), " &
                                                                  "     '" & Replace(txt_OBS.Text, "'", "''") & " - Ordem de Serviço Nr. ', " &
-                                                                 "" & If(Not IsNumeric(txt_Moeda.Text), DBNull.Value, txt_Moeda.Text) & ", " &
+                                                                 "" & If(Not IsNumeric(txt_Moeda.Text), "NULL", txt_Moeda.Text) & ", " &
                                                                  "" & If(IsNumeric(MoedaCliente.Vl_Ultima_Cotacao), Replace(MoedaCliente.Vl_Ultima_Cotacao, ",", "."), 1) & ")")
             Registros = Funcoes.Busca_Identity("TBL_PEDIDOS")
             Cod_Importacao = ""
@@ -284,8 +284,8 @@ Partial Public Class frm_Ordem_Servico_Simplificado
     End Sub
 
     Private Function Busca_UF_Cliente(Cd_Lancamento As Long) As String
+        Dim rst_Pesquisa As New ADODB.Recordset
         Try
-            Dim rst_Pesquisa As New ADODB.Recordset
             Dim vSql As String = ""
             With rst_Pesquisa
                 .ActiveConnection = ConexaoBd.CnBanco
@@ -299,12 +299,14 @@ Partial Public Class frm_Ordem_Servico_Simplificado
         Catch ex As Exception
             Procedures.Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Return ""
+        Finally
+            Fechar_Recordset(rst_Pesquisa)
         End Try
     End Function
 
     Private Function Busca_UF_Filial(Cd_Lancamento As Long) As String
+        Dim rst_Pesquisa As New ADODB.Recordset
         Try
-            Dim rst_Pesquisa As New ADODB.Recordset
             Dim vSql As String = ""
             With rst_Pesquisa
                 .ActiveConnection = ConexaoBd.CnBanco
@@ -318,6 +320,8 @@ Partial Public Class frm_Ordem_Servico_Simplificado
         Catch ex As Exception
             Procedures.Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Return ""
+        Finally
+            Fechar_Recordset(rst_Pesquisa)
         End Try
     End Function
 End Class
