@@ -123,6 +123,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
                 .Fields("NR_IND_PRES").Value = Cd_Indicador_Presenca
                 .Update()
                 Cd_Lancamento = .Fields("CD_LANCAMENTO").Value
+                .Close()
             End With
 
             Dim StrImportacao As String = ""
@@ -158,6 +159,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
                         Dim Ds_CME As String = ""
                         Dim Cd_Est_Cliente As String = ""
                         Dim Cd_Est_Filial As String = ""
+                        Dim PlacaKmGravada As Boolean = False
                         ' The client and branch states are read once per invoice because every
                         ' item shares the same header.
                         Cd_Est_Cliente = Busca_UF_Cliente(Cd_Lancamento)
@@ -183,7 +185,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
                                             If Not IsDBNull(.Fields("CD_CME_DUF").Value) Then
                                                 Cd_CME = .Fields("CD_CME_DUF").Value
                                             Else
-                                                Cd_CME = retornarValorConsulta(Of Integer)(String.Format("SELECT CD_CME_FUF FROM TBL_MATERIAIS_SUBGRUPO WHERE CD_SUBGRUPO = {0}", Rst_Servicos_Verificar.Fields("CD_SUBGRUPO").Value), 0, False)
+                                                Cd_CME = retornarValorConsulta(Of Integer)(String.Format("SELECT CD_CME_DUF FROM TBL_MATERIAIS_SUBGRUPO WHERE CD_SUBGRUPO = {0}", Rst_Servicos_Verificar.Fields("CD_SUBGRUPO").Value), 0, False)
                                                 If Cd_CME = 0 Then
                                                     Cd_CME = retornarValorConsulta(Of Integer)(String.Format("SELECT CD_CME_DUF FROM TBL_EMPRESAS_FILIAIS WHERE CD_FILIAL = {0}", Codigo_Filial), 0, False)
                                                 End If
@@ -204,7 +206,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
                                     End If
                                     .Close()
                                 End With
-                                If Not IsNumeric(Cd_CME) Then
+                                If Not IsNumeric(Cd_CME) OrElse Val(Cd_CME) = 0 Then
                                     MsgBox("Natureza do Estoque do Serviço: " & Rst_Servicos.Fields("DS_MATERIAL").Value & " não está Configurado no Cadastro de Serviços!" & vbCrLf & "Favor Verificar Configurações.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                                     Rst_Servicos.Close()
                                     Rst_Servicos = Nothing
@@ -308,7 +310,8 @@ Partial Public Class frm_Ordem_Servico_Simplificado
                             End If
 
                             Dim PlacaKmOS As String = ""
-                            If utilizaPlacaKmObsOS Then
+                            If utilizaPlacaKmObsOS AndAlso Not PlacaKmGravada Then
+                                PlacaKmGravada = True
                                 PlacaKmOS = BuscarPlacaKmOrdemServico(lbl_Cod.Text)
                                 ' Accents are removed and single quotes doubled before the text
                                 ' goes into the SQL literal. CHAR(13)+CHAR(10) puts the plate and
