@@ -959,15 +959,17 @@ Continua:
 
             frm_Principal.st_Status.Text = "Aguarde... Atualizando Rateios."
             Application.DoEvents()
-            ' Cost allocation and totals run after the commit, once for NrLancamento and once for
-            ' Codigo_Pesquisado.
+            ' Cost allocation and totals run after the commit, once for NrLancamento and, when a
+            ' services invoice was made (FormaFaturamento 1), once for Codigo_Pesquisado.
             ConexaoBd.CnBanco.Execute("EXEC SP_RATEIO_CUSTO_NOTAS_FATURAMENTO " & NrLancamento)
 
             ConexaoBd.CnBanco.Execute("EXEC SP_TOTAL_NOTAS_FATURAMENTO " & NrLancamento)
 
-            ConexaoBd.CnBanco.Execute("EXEC SP_RATEIO_CUSTO_NOTAS_FATURAMENTO " & Codigo_Pesquisado)
+            If FormaFaturamento = 1 Then
+                ConexaoBd.CnBanco.Execute("EXEC SP_RATEIO_CUSTO_NOTAS_FATURAMENTO " & Codigo_Pesquisado)
 
-            ConexaoBd.CnBanco.Execute("EXEC SP_TOTAL_NOTAS_FATURAMENTO " & Codigo_Pesquisado)
+                ConexaoBd.CnBanco.Execute("EXEC SP_TOTAL_NOTAS_FATURAMENTO " & Codigo_Pesquisado)
+            End If
 
             Loading_Fim(False)
 

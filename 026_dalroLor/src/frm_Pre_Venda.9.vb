@@ -340,8 +340,10 @@ Partial Public Class frm_Pre_Venda
             ConexaoBd.CnBanco.Execute("EXEC SP_RATEIO_CUSTO_NOTAS_FATURAMENTO " & Cod_Lancamento)
             ConexaoBd.CnBanco.Execute("EXEC SP_TOTAL_NOTAS_FATURAMENTO " & Cod_Lancamento)
 
-            ConexaoBd.CnBanco.Execute("EXEC SP_RATEIO_CUSTO_NOTAS_FATURAMENTO " & Variaveis.Codigo_Pesquisado)
-            ConexaoBd.CnBanco.Execute("EXEC SP_TOTAL_NOTAS_FATURAMENTO " & Variaveis.Codigo_Pesquisado)
+            If Flag_Servico Then
+                ConexaoBd.CnBanco.Execute("EXEC SP_RATEIO_CUSTO_NOTAS_FATURAMENTO " & Variaveis.Codigo_Pesquisado)
+                ConexaoBd.CnBanco.Execute("EXEC SP_TOTAL_NOTAS_FATURAMENTO " & Variaveis.Codigo_Pesquisado)
+            End If
 
             ConexaoBd.CnBanco.Execute("SP_CALCULA_VOLUMES_NOTAS_FATURAMENTO " & Cod_Lancamento & ", " & Variaveis.Codigo_Empresa)
 
