@@ -992,7 +992,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
                                     .Close()
                                 End With
 
-                                If Not IsNumeric(Cd_CME) Then
+                                If Not IsNumeric(Cd_CME) OrElse Val(Cd_CME) = 0 Then
                                     Transacao_Cancelar(Me)
                                     MsgBox("Natureza do Estoque do Produto: " & .Fields("DS_MATERIAL").Value & " não está Configurado no Cadastro de Produtos!" & vbNewLine &
                                            "Favor Verificar Configurações [Menu / Estoque / Cadastros / Produtos].", MsgBoxStyle.Exclamation, My.Application.Info.Title)
@@ -1049,7 +1049,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
                                     .Close()
                                 End With
 
-                                If Not IsNumeric(Cd_CME) Then
+                                If Not IsNumeric(Cd_CME) OrElse Val(Cd_CME) = 0 Then
                                     Transacao_Cancelar(Me)
                                     MsgBox("Natureza do Estoque do Serviço: " & .Fields("DS_MATERIAL").Value & " não está Configurado no Cadastro de Serviços!" & vbNewLine &
                                            "Favor Verificar Configurações.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
