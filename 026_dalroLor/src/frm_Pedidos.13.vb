@@ -327,7 +327,7 @@ Partial Public Class frm_Pedidos
                                                             frm_Principal.st_Status.Text = "Aguarde... Buscando Custo Médio do Produto - " & .Fields("CD_MATERIAL_FICHA_TECNICA").Value
                                                             Application.DoEvents()
 
-                                                            Dim vVl_Custo_Medio_Produto_Consumo As String = Replace(Busca_CustoMedio(.Fields("CD_MATERIAL_FICHA_TECNICA").Value, Codigo_Filial), ",", ".")
+                                                            Dim vVl_Custo_Medio_Produto_Consumo As String = Busca_CustoMedio(.Fields("CD_MATERIAL_FICHA_TECNICA").Value, Codigo_Filial)
 
                                                             If X_Usa_Controle_Almoxarifado Then
                                                                 ' Filled only when warehouse control is on. An empty
