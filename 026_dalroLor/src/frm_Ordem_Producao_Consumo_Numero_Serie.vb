@@ -585,7 +585,7 @@ Public Class frm_Ordem_Producao_Consumo_Numero_Serie
 
                     .MoveFirst()
                     Do While Not .EOF
-                        CnBanco.Execute("UPDATE DBO.TBL_ORDEM_PRODUCAO_CONSUMO_NUMEROS_SERIE SET CD_ITEM = " & ISeq & " WHERE (CD_ENTRADA = " & CLng(ed_Lancamento.Text) & ") AND (CD_ITEM = " & CLng(.Fields("CD_ITEM").Value) & ")")
+                        Executar_Consulta("UPDATE DBO.TBL_ORDEM_PRODUCAO_CONSUMO_NUMEROS_SERIE SET CD_ITEM = " & ISeq & " WHERE (CD_ENTRADA = " & CLng(ed_Lancamento.Text) & ") AND (CD_ITEM_NF = ?) AND (CD_ITEM = " & CLng(.Fields("CD_ITEM").Value) & ")", CLng(frm_Ordem_Producao_Consumo.ed_Item.Text))
                         ISeq = ISeq + 1
                         .MoveNext()
                     Loop
@@ -1001,8 +1001,9 @@ Public Class frm_Ordem_Producao_Consumo_Numero_Serie
                 Case "CHAMOU_CADASTRO"
 
                     ' When opened for editing with an item chosen, Localizar loads the header and
-                    ' grid itself. The setup below, including maximizing, is skipped.
+                    ' grid itself. The rest of the setup below, including maximizing, is skipped.
                     If Codigo_Pesquisado > 0 Then
+                        Alinha_Header()
                         Localizar()
                         Exit Sub
                     End If
