@@ -151,7 +151,7 @@ Partial Public Class frm_Ordem_Producao_Produto_Produzido
                 Provider_Erro(frm_Principal.ErrorProvider, txt_Produto, "Código do Produto é Obrigatório.",
                               ErrorIconAlignment.MiddleLeft)
 
-            If txt_NrQuantidade_Produzida.Text <= 0 Then _
+            If Not IsNumeric(txt_NrQuantidade_Produzida.Text) OrElse CDbl(txt_NrQuantidade_Produzida.Text) <= 0 Then _
                 Provider_Erro(frm_Principal.ErrorProvider, txt_NrQuantidade_Produzida,
                               "A Quantidade deve ser Maior que Zero.", ErrorIconAlignment.MiddleLeft)
 
