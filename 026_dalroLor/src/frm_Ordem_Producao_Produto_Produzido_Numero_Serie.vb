@@ -24,6 +24,17 @@ Public Class frm_Ordem_Producao_Produto_Produzido_Numero_Serie
         Return Long.Parse(Trim(Texto), Globalization.NumberStyles.Integer, Globalization.CultureInfo.InvariantCulture).ToString(Globalization.CultureInfo.InvariantCulture)
     End Function
 
+    ''' <summary>
+    ''' Busca_Count that leaves out the saved row being edited (SERIE.CD_ID, sent as a parameter),
+    ''' so a row is not counted against its own serial. With no saved row loaded it is Busca_Count.
+    ''' </summary>
+    Private Function Busca_Count_Outras_Series(ByVal Tabela As String, ByVal Filtro As String) As Long
+        If Not IsNumeric(lbl_ID.Text) Then Return Busca_Count(Tabela, Filtro)
+        Dim Rs As ADODB.Recordset = Executar_Consulta("SELECT COUNT(*) AS TOTAL FROM " + Tabela + " WHERE " + Filtro + " AND SERIE.CD_ID <> ?", CLng(Codigo_Numerico(lbl_ID.Text)))
+        Busca_Count_Outras_Series = CLng(Rs.Fields("TOTAL").Value)
+        Rs.Close()
+    End Function
+
     Private Function Get_Permissao_User_OLD() As Byte
         Try
             frm_Principal.st_Status.Text = "Aguarde... Verificando Permissões de Acesso."
@@ -331,8 +342,8 @@ Public Class frm_Ordem_Producao_Produto_Produzido_Numero_Serie
             ' A serial is refused if it appears on any order with CD_STATUS = 2, anywhere on the
             ' current entry (across all its product items), or in
             ' TBL_MATERIAIS_KARDEX_ARMAMENTO_SERIE.
-            If (Busca_Count("TBL_ORDEM_PRODUCAO_PRODUTO_PRODUZIDO_NUMEROS_SERIE AS SERIE INNER JOIN TBL_ORDEM_PRODUCAO AS CABECALHO ON SERIE.CD_ENTRADA = CABECALHO.CD_ENTRADA", "SERIE.DS_NR_SERIE = '" + strSerie + "' AND CABECALHO.CD_STATUS = 2") > 0) OrElse
-                (Busca_Count("TBL_ORDEM_PRODUCAO_PRODUTO_PRODUZIDO_NUMEROS_SERIE AS SERIE INNER JOIN TBL_ORDEM_PRODUCAO AS CABECALHO ON SERIE.CD_ENTRADA = CABECALHO.CD_ENTRADA", "SERIE.DS_NR_SERIE = '" + strSerie + "' AND CABECALHO.CD_ENTRADA = " + Codigo_Numerico(frm_Ordem_Producao_Produto_Produzido.ed_Entrada.Text)) > 0) OrElse
+            If (Busca_Count_Outras_Series("TBL_ORDEM_PRODUCAO_PRODUTO_PRODUZIDO_NUMEROS_SERIE AS SERIE INNER JOIN TBL_ORDEM_PRODUCAO AS CABECALHO ON SERIE.CD_ENTRADA = CABECALHO.CD_ENTRADA", "SERIE.DS_NR_SERIE = '" + strSerie + "' AND CABECALHO.CD_STATUS = 2") > 0) OrElse
+                (Busca_Count_Outras_Series("TBL_ORDEM_PRODUCAO_PRODUTO_PRODUZIDO_NUMEROS_SERIE AS SERIE INNER JOIN TBL_ORDEM_PRODUCAO AS CABECALHO ON SERIE.CD_ENTRADA = CABECALHO.CD_ENTRADA", "SERIE.DS_NR_SERIE = '" + strSerie + "' AND CABECALHO.CD_ENTRADA = " + Codigo_Numerico(frm_Ordem_Producao_Produto_Produzido.ed_Entrada.Text)) > 0) OrElse
                 (Busca_Count("TBL_MATERIAIS_KARDEX_ARMAMENTO_SERIE", "NR_SERIE = '" + strSerie + "'") > 0) Then
                 MsgBox("JÁ EXISTE UMA SÉRIE INFORMADA COM O VALOR ATUAL!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                 Me.txt_Serie.Text = ""
@@ -593,7 +604,7 @@ Public Class frm_Ordem_Producao_Produto_Produzido_Numero_Serie
                         ' The rows were read through a client cursor, so these UPDATEs do not
                         ' change the values being iterated. With items 1, 2 and 4 left after
                         ' deleting 3, they become 1, 2 and 3 in the order they were read.
-                        CnBanco.Execute("UPDATE DBO.TBL_ORDEM_PRODUCAO_PRODUTO_PRODUZIDO_NUMEROS_SERIE SET CD_ITEM = " + Numerador.ToString + " WHERE (CD_ENTRADA = " + strEntrada + ") AND (CD_ITEM = " & .Fields("CD_ITEM").Value & ")")
+                        Executar_Consulta("UPDATE DBO.TBL_ORDEM_PRODUCAO_PRODUTO_PRODUZIDO_NUMEROS_SERIE SET CD_ITEM = " + Numerador.ToString + " WHERE (CD_ENTRADA = " + strEntrada + ") AND (CD_ITEM_NF = ?) AND (CD_ITEM = " & .Fields("CD_ITEM").Value & ")", CLng(Codigo_Numerico(frm_Ordem_Producao_Produto_Produzido.ed_Item.Text)))
 
                         Numerador = Numerador + 1
 
@@ -937,6 +948,7 @@ Public Class frm_Ordem_Producao_Produto_Produzido_Numero_Serie
             ' Opened with a pending code from "CHAMOU_CADASTRO", the form loads that row directly.
             ' Otherwise it shows the header and grid and maximizes.
             If frm_Nome = "CHAMOU_CADASTRO" AndAlso Codigo_Pesquisado > 0 Then
+                Alinha_Header()
                 Localizar()
             Else
                 Alinha_Header()
