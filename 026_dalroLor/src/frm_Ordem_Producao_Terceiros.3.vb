@@ -358,12 +358,12 @@ Partial Public Class frm_Ordem_Producao_Terceiros
     ''' cost.
     ''' </summary>
     Private Sub Atualiza_Ficha_Tecnica()
+        Dim Tb_Itens_Nota As New ADODB.Recordset
         Try
 
             frm_Principal.st_Status.Text = "Aguarde... Buscando Produtos da Nota Fiscal."
             Application.DoEvents()
 
-            Dim Tb_Itens_Nota As New ADODB.Recordset
             Dim _Filtro As String = ""
 
             With Tb_Itens_Nota
@@ -436,6 +436,8 @@ Partial Public Class frm_Ordem_Producao_Terceiros
             Tb_Itens_Nota = Nothing
 
         Catch ex As Exception
+
+            Fechar_Recordset(Tb_Itens_Nota)
 
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name.ToString, Me.Name, Nothing)
 
