@@ -416,10 +416,10 @@ Partial Public Class frm_Ordem_Producao_Terceiros_Consumo
 
     Private Sub Atualiza_Item()
 
+        Dim Tb1 As New ADODB.Recordset, Ssql As String
+
         Try
             'Quando há exclusão do lançamento deve ser atualizado a necessidade de ajuste no ITEM da tabela
-
-            Dim Tb1 As New ADODB.Recordset, Ssql As String
 
             With Tb1
 
@@ -461,6 +461,7 @@ Partial Public Class frm_Ordem_Producao_Terceiros_Consumo
             Tb1 = Nothing
 
         Catch ex As Exception
+            Fechar_Recordset(Tb1)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
 
         End Try
