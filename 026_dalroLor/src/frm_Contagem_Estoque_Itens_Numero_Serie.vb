@@ -1,4 +1,5 @@
 Imports ADODB
+Imports LinqToDB.Data
 Imports Ninject
 Imports Mivorio.Empresarial.BD
 Imports Mivorio.Empresarial.BD.Tabelas.GerenciadorEmpresa
@@ -757,7 +758,7 @@ Public Class frm_Contagem_Estoque_Itens_Numero_Serie
                 Dim i As Integer = 1
                 rsConsulta.MoveFirst()
                 Do While Not rsConsulta.EOF
-                    _contexto.ExecutarComando($"UPDATE DBO.TBL_CONTAGEM_ESTOQUE_ITENS_NUMEROS_SERIE SET CD_ITEM = {i} WHERE (CD_LANCAMENTO = {lancamento}) AND (CD_ITEM = {rsConsulta.Fields("CD_ITEM").Value})")
+                    _contexto.Execute($"UPDATE DBO.TBL_CONTAGEM_ESTOQUE_ITENS_NUMEROS_SERIE SET CD_ITEM = {i} WHERE (CD_LANCAMENTO = {lancamento}) AND (CD_ITEM_CONTAGEM_ESTOQUE = @item) AND (CD_ITEM = {rsConsulta.Fields("CD_ITEM").Value})", New DataParameter("item", CLng(frm_Materiais_Contagem_Estoque_Itens.ed_Item.Text)))
                     i = i + 1
                     rsConsulta.MoveNext()
                 Loop

@@ -614,7 +614,7 @@ Public Class frm_Requisicao_Itens_Numero_Serie
 
                 Do While Not TbItens.EOF
 
-                    ConexaoBd.CnBanco.Execute(String.Format("UPDATE DBO.TBL_REQUISICAO_ITENS_NUMEROS_SERIE SET CD_ITEM = {0} WHERE (CD_REQUISICAO = {1}) AND (CD_ITEM = {2})", Ds_Item, Me.ed_Lancamento.Text, TbItens.Fields("CD_ITEM").Value))
+                    Executar_Consulta(String.Format("UPDATE DBO.TBL_REQUISICAO_ITENS_NUMEROS_SERIE SET CD_ITEM = {0} WHERE (CD_REQUISICAO = {1}) AND (CD_ITEM_ORDEM = ?) AND (CD_ITEM = {2})", Ds_Item, Me.ed_Lancamento.Text, TbItens.Fields("CD_ITEM").Value), CLng(frm_Requisicao_Itens.ed_Item.Text))
 
                     Ds_Item += 1
                     TbItens.MoveNext()
