@@ -717,7 +717,7 @@ Public Class frm_Ordem_Producao_Impressao_Coletiva
 
                     ' A reversed range only shows the error icon. e.Cancel stays False, so focus
                     ' may leave with the final date before the initial one.
-                    If CDate(txt_DtFinal_Entrada.Text) < CDate(txt_DtInicial_Entrada.Text) Then
+                    If IsDate(txt_DtInicial_Entrada.Text) AndAlso CDate(txt_DtFinal_Entrada.Text) < CDate(txt_DtInicial_Entrada.Text) Then
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_DtFinal_Entrada, "A Data Final deve ser Maior que a Data Inicial.", ErrorIconAlignment.MiddleLeft)
                     Else
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_DtInicial_Entrada, "", ErrorIconAlignment.MiddleLeft)
