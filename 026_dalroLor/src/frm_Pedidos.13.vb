@@ -446,9 +446,11 @@ Partial Public Class frm_Pedidos
 
                     ' This clears DS_OBS on every production order tied to this sales order, not
                     ' only on the ones created in this call.
-                    CnBanco.Execute("UPDATE DBO.TBL_ORDEM_PRODUCAO SET DS_OBS = NULL WHERE CD_PEDIDO = " & CLng(Me.lbl_Cod.Text))
-
-                    CnBanco.Execute("ENABLE TRIGGER TRG_TBL_ORDEM_PRODUCAO_REGATUALIZAR ON TBL_ORDEM_PRODUCAO")
+                    Try
+                        CnBanco.Execute("UPDATE DBO.TBL_ORDEM_PRODUCAO SET DS_OBS = NULL WHERE CD_PEDIDO = " & CLng(Me.lbl_Cod.Text))
+                    Finally
+                        CnBanco.Execute("ENABLE TRIGGER TRG_TBL_ORDEM_PRODUCAO_REGATUALIZAR ON TBL_ORDEM_PRODUCAO")
+                    End Try
 
                 End If
 
