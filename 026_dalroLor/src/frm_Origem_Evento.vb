@@ -389,6 +389,8 @@ Sair_da_Rotina:
                 If btn_Editar.Enabled = False Then
                     If MsgBox("Salvar Registro?", 4 + 32, My.Application.Info.Title) = 6 Then
                         Gravar(0)
+                        ' A save that failed leaves Salvar enabled; the input is kept on screen.
+                        If btn_Salvar.Enabled = True Then Exit Sub
                     End If
                 End If
             End If
