@@ -520,6 +520,8 @@ Cancela_Cadastro:
                 If btn_Editar.Enabled = False Then
                     If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then
                         Gravar(0)
+                        ' A save that failed leaves Salvar enabled; the input is kept on screen.
+                        If btn_Salvar.Enabled = True Then Exit Sub
                     End If
                 End If
             End If
