@@ -340,6 +340,7 @@ Partial Public Class frm_Notas_Faturamento
             Return Busca_Campo_Tabela(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "CD_STATUS", "TBL_NOTAS_FATURAMENTO", "CD_LANCAMENTO = " & lbl_Cod.Text, "", "").ToInt().ToEnum(Of EStatusLancamento)(EStatusLancamento.NaoBaixado).Value
         Catch ex As Exception
             TratarException(ex, Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
+            Throw
         End Try
     End Function
 

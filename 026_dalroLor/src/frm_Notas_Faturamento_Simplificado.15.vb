@@ -335,9 +335,10 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
             Return Funcoes.Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "CD_STATUS", "TBL_NOTAS_FATURAMENTO", "CD_LANCAMENTO = " & CodigoNumerico(lbl_Cod.Text), "", "").ToInt.ToEnum(EStatusLancamento.Pendente)
 
         Catch ex As Exception
-            ' After the exception is handled the function ends without Return, so it yields the
-            ' enum's zero value.
+            ' The error is shown and raised again, so the caller does not go on with a made-up
+            ' status.
             Procedures.TratarException(ex, System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
+            Throw
         End Try
 
     End Function
