@@ -128,11 +128,11 @@ Partial Public Class frm_Outras_Notas_Dinamico
                         frm_Principal.st_Status.Text = "Aguarde... Atualizando Observações Venda Ordem."
                         System.Windows.Forms.Application.DoEvents()
 
-                        ' Empty remarks are overwritten. Existing remarks get the new text
-                        ' appended after a single space. Single quotes are doubled so the text
-                        ' stays inside the SQL string literal.
+                        ' The linked invoice's remarks get the new text appended after a single
+                        ' space, or the text alone when they are empty. Single quotes are doubled
+                        ' so the text stays inside the SQL string literal.
                         If IsDBNull(.Fields("DS_OBS").Value) Then
-                            ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO SET DS_OBS = '" & Replace(Ds_Entidade, "'", "''") &
+                            ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO SET DS_OBS = ISNULL(DS_OBS + ' ', '') + '" & Replace(Ds_Entidade, "'", "''") &
                                                       "' WHERE (CD_LANCAMENTO = " & Cod_Lancamento & ")")
                         Else
                             ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO SET DS_OBS = ISNULL(DS_OBS, '') + ' " & Replace(Ds_Entidade, "'", "''") & "'" &
