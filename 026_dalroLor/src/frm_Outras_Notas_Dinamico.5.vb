@@ -165,6 +165,7 @@ Partial Public Class frm_Outras_Notas_Dinamico
                     ' at this point.
                     If .RecordCount > 0 Then
 
+                        Ds_Entidade = ""
                         If Not IsDBNull(.Fields("DS_CLIENTE").Value) Then
                             Ds_Entidade = "EMITENTE: " & .Fields("DS_CLIENTE").Value & ", "
                         End If
