@@ -317,8 +317,8 @@ Partial Public Class frm_Pedidos
 
                     Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Tabela, Comando)
                     Comando = ""
-                    ' A missing carrier cancels validation. An inactive carrier only shows the
-                    ' error, does not cancel, and keeps the previous description in the label.
+                    ' A missing or inactive carrier cancels validation; an inactive one also
+                    ' clears the previous description from the label.
                     If .RecordCount = 0 Then
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Transportador, "Nenhum Transportador com este Código", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
@@ -328,6 +328,8 @@ Partial Public Class frm_Pedidos
                         ' A zero or null X_ATIVO counts as inactive.
                         If .Fields("X_ATIVO").Value = 0 OrElse IsDBNull(.Fields("X_ATIVO").Value) Then
                             Provider_Erro(frm_Principal.ErrorProvider, txt_Transportador, "Transportador não está ativo", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
+                            lbl_Transportador.Text = ""
+                            e.Cancel = True
                             txt_Transportador.Focus()
                         Else
                             lbl_Transportador.Text = .Fields("DS_ENTIDADE").Value
