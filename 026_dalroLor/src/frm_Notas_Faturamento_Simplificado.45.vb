@@ -491,6 +491,8 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
 
     Private Sub txtDtPrevisaoEntrega_Validating(sender As Object, e As CancelEventArgs) Handles txtDtPrevisaoEntrega.Validating
         Try
+            Provider_Erro(frm_Principal.ErrorProvider, txtDtPrevisaoEntrega, "", ErrorIconAlignment.MiddleLeft)
+
             If Not Trim(txtDtPrevisaoEntrega.Text) = "" Then
                 If Not Format_Data(txtDtPrevisaoEntrega, txtDtPrevisaoEntrega.Text) Then
                     ' Only a date that cannot be parsed cancels leaving the field. The range rules
