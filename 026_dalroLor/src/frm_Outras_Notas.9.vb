@@ -62,6 +62,8 @@ Partial Public Class frm_Outras_Notas
                     ' 4 + 32 is Yes/No buttons with the question icon.
                     If MsgBox("Salvar Registro?", 4 + 32, My.Application.Info.Title) = MsgBoxResult.Yes Then
                         Gravar(0)
+                        ' A save that failed leaves Salvar enabled; the input is kept on screen.
+                        If btn_Salvar.Enabled Then Exit Sub
                     End If
                 End If
             End If
