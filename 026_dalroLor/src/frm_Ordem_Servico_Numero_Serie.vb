@@ -795,15 +795,15 @@ Public Class frm_Ordem_Servico_Numero_Serie
     Private Sub frm_Ordem_Servico_Numero_Serie_Shown(sender As Object, e As EventArgs) Handles Me.Shown
 
         Try
+            ' AutoGenerateColumns is turned off before the first bind, so only the four designed
+            ' columns appear.
+            Call Alinha_Header()
             ' When another form opened this one with a chosen item, that record is loaded
             ' directly. Localizar fills the header and the grid itself.
             If frm_Nome = "CHAMOU_CADASTRO" AndAlso Codigo_Pesquisado > 0 Then
                 Call Localizar()
                 Exit Sub
             End If
-            ' AutoGenerateColumns is turned off before the first bind, so only the four designed
-            ' columns appear.
-            Call Alinha_Header()
             Call Carrega_Dados_Cabecalho()
             Call Carrega_Grid_Itens()
             '
