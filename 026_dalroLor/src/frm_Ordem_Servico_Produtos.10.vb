@@ -50,6 +50,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
             End Try
 
             If Not IsNothing(rcProduto) Then
+                Try
                 With rcProduto
                     Vl_Venda = .Fields("VL_VENDA").Value
 
@@ -283,7 +284,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
 
                     Provider_Erro(frm_Principal.ErrorProvider, txt_Produto, "", ErrorIconAlignment.MiddleLeft)
 
-                    lbl_Estoque.Text = "Vl. Mínimo Venda: " & If(IsNumeric(.Fields("VL_MINIMO_VENDA").Value), Format(CDbl(.Fields("VL_MINIMO_VENDA").Value), "#,#### #0.00000"), "")
+                    lbl_Estoque.Text = "Vl. Mínimo Venda: " & If(IsNumeric(.Fields("VL_MINIMO_VENDA").Value), Format(CDbl(.Fields("VL_MINIMO_VENDA").Value), "#,######0.00000"), "")
 
                     Dim Rc_Estoque_Produto As New DataSet
 
@@ -333,6 +334,9 @@ Partial Public Class frm_Ordem_Servico_Produtos
 
                     rcProduto = Nothing
                 End With
+                Finally
+                    Fechar_Recordset(rcProduto)
+                End Try
             End If
 
 
