@@ -588,10 +588,11 @@ Partial Public Class frm_Ordem_Servico_Produtos
 
         Busca_Valor_Custo_Medio = 0
 
+        'Ok Tabela Itens de Pedido
+        Dim Rst_Itens_Custo As New ADODB.RecordsetClass
+
         Try
 
-            'Ok Tabela Itens de Pedido
-            Dim Rst_Itens_Custo As New ADODB.RecordsetClass
             Dim Sql As String = String.Empty
             With Rst_Itens_Custo
                 .CursorLocation = 3
@@ -619,10 +620,10 @@ Partial Public Class frm_Ordem_Servico_Produtos
                 Busca_Valor_Custo_Medio = Rst_Itens_Custo.Fields("VL_CUSTO_MEDIO").Value
             End If
 
-            Rst_Itens_Custo = Nothing
-
         Catch EX As Exception
             Call Trata_Erros(EX.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            Fechar_Recordset(Rst_Itens_Custo)
         End Try
 
     End Function
