@@ -329,9 +329,6 @@ Partial Public Class frm_Ordem_Servico_Produtos
                     .Fields("CD_LOTE").Value = txtLote.Text
                 End If
 
-                .Fields("VL_UNITARIO_MOEDA").Value = CDbl(txt_Vl_Unitario_Moeda.Text)
-                .Fields("VL_TOTAL_MOEDA").Value = CDbl(ed_Vl_Total_Item_Moeda.Text)
-
                 ' The update time comes from the server, not the local clock.
                 .Fields("DT_ATUALIZACAO").Value = Funcoes.Busca_DataHora_Servidor(4)
 
