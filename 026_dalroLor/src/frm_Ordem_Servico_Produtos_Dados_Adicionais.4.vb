@@ -240,7 +240,7 @@ Partial Public Class frm_Ordem_Servico_Produtos_Dados_Adicionais
                     End If
 
                     .Fields("X_APROVADO_INSPECAO_INICIAL").Value = X_Aprovado_Inspecao_Inicial.Checked
-                    .Fields("X_REPROVADO_INSPECAO_INICIAL").Value = X_Reprocesso_Inspecao_Inicial.Checked
+                    .Fields("X_REPROVADO_INSPECAO_INICIAL").Value = X_Reprovado_Inspecao_Inicial.Checked
                     .Fields("X_REPROCESSO_INSPECAO_INICIAL").Value = X_Reprocesso_Inspecao_Inicial.Checked
 
                     'Raspagem
