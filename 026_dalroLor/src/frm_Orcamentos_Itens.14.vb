@@ -400,7 +400,7 @@ Partial Public Class frm_Orcamentos_Itens
 
                     ' The permitted stock is available stock minus pending quotations, e.g. 50 -
                     ' 12 = 38.
-                    lbl_Estoque.Text = "Vl. Mínimo Venda: " & If(IsNumeric(RecProduto.Fields.Item("VL_MINIMO_VENDA").Value), Format(CDbl(RecProduto.Fields.Item("VL_MINIMO_VENDA").Value), "#,#### #0.00000"), "")
+                    lbl_Estoque.Text = "Vl. Mínimo Venda: " & If(IsNumeric(RecProduto.Fields.Item("VL_MINIMO_VENDA").Value), Format(CDbl(RecProduto.Fields.Item("VL_MINIMO_VENDA").Value), "#,######0.00000"), "")
 
                     Dim Ds As New DataSet
 

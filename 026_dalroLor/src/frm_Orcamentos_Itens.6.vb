@@ -298,7 +298,7 @@ Partial Public Class frm_Orcamentos_Itens
 
                 ' This replaces the label text, and the stock figures are appended after it, so
                 ' this line must run first. A NULL or non-numeric value leaves the figure blank.
-                lbl_Estoque.Text = "Vl. Mínimo Venda: " & If(IsNumeric(Rst.Fields("VL_MINIMO_VENDA").Value), Format(CDbl(Rst.Fields("VL_MINIMO_VENDA").Value), "#,#### #0.00000"), "")
+                lbl_Estoque.Text = "Vl. Mínimo Venda: " & If(IsNumeric(Rst.Fields("VL_MINIMO_VENDA").Value), Format(CDbl(Rst.Fields("VL_MINIMO_VENDA").Value), "#,######0.00000"), "")
 
                 If IsNumeric(Rst.Fields("CD_OBRA").Value) Then
                     txt_obra.Text = Rst.Fields("CD_OBRA").Value

@@ -115,10 +115,10 @@ Partial Public Class frm_Pedidos_Balcao
                 ' These three columns have no NULL guard. A NULL makes CType throw, and the catch
                 ' below then skips every later step, including Loading_Fim.
                 lbl_Produto.Text &= "  Vl. Venda Dois: " & Format(CType(TbOrcamentosItens.Fields("VL_VENDA_DOIS").Value, Double), "#,#######0.0000000")
-                lbl_Produto.Text &= "  Vl. Custo Gerencial: " & Format(CType(TbOrcamentosItens.Fields("VL_CUSTO_GERENCIAL").Value, Double), "#,#### #0.00000")
+                lbl_Produto.Text &= "  Vl. Custo Gerencial: " & Format(CType(TbOrcamentosItens.Fields("VL_CUSTO_GERENCIAL").Value, Double), "#,######0.00000")
                 ' This assignment replaces any earlier text, so stock figures from a previous line
                 ' never pile up.
-                lbl_Estoque.Text = "Vl. Mínimo Venda: " & Format(CType(TbOrcamentosItens.Fields("VL_MINIMO_VENDA").Value, Double), "#,#### #0.00000")
+                lbl_Estoque.Text = "Vl. Mínimo Venda: " & Format(CType(TbOrcamentosItens.Fields("VL_MINIMO_VENDA").Value, Double), "#,######0.00000")
 
                 If Not IsDBNull(TbOrcamentosItens.Fields("NR_ITEM_ORDEM_COMPRA").Value) Then txt_NroItemOrdemCompra.Text = CType(TbOrcamentosItens.Fields("NR_ITEM_ORDEM_COMPRA").Value, String)
                 If Not IsDBNull(TbOrcamentosItens.Fields("DS_PEDIDO_COMPRA").Value) Then txt_NroPedidoCompra.Text = CType(TbOrcamentosItens.Fields("DS_PEDIDO_COMPRA").Value, String)

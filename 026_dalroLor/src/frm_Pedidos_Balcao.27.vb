@@ -209,7 +209,7 @@ Partial Public Class frm_Pedidos_Balcao
 
                     lbl_Produto.Text = lbl_Produto.Text & "  Vl. Venda Dois: " & Format(CDbl(rs_Produto.Fields("VL_VENDA_DOIS").Value), "#,#######0.0000000")
 
-                    lbl_Estoque.Text = "Vl. Mínimo Venda: " & If(IsNumeric(rs_Produto.Fields("VL_MINIMO_VENDA").Value), Format(CDbl(rs_Produto.Fields("VL_MINIMO_VENDA").Value), "#,#### #0.00000"), "")
+                    lbl_Estoque.Text = "Vl. Mínimo Venda: " & If(IsNumeric(rs_Produto.Fields("VL_MINIMO_VENDA").Value), Format(CDbl(rs_Produto.Fields("VL_MINIMO_VENDA").Value), "#,######0.00000"), "")
 
                     lbl_Unidade.Text = rs_Produto.Fields("DS_ABREVIATURA").Value
 
@@ -285,7 +285,7 @@ Partial Public Class frm_Pedidos_Balcao
 
                     lbl_Produto.Text = lbl_Produto.Text & "  Estoque Atual: " & Format(CDbl(NR_ESTOQUE_DISPONIVEL), "Standard")
 
-                    lbl_Estoque.Text = "Vl. Custo Gerencial: " & Format(CDbl(rs_Produto.Fields("VL_CUSTO_GERENCIAL").Value), "#,#### #0.00000")
+                    lbl_Estoque.Text = "Vl. Custo Gerencial: " & Format(CDbl(rs_Produto.Fields("VL_CUSTO_GERENCIAL").Value), "#,######0.00000")
 
                     If X_Exibir_Dados_Estoque Then
 

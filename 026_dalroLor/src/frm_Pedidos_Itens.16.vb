@@ -117,7 +117,7 @@ Partial Public Class frm_Pedidos_Itens
                     End If
 
                     lbl_Produto.Text &= "  Vl. Venda Dois: " & Format(CDbl(.Fields("VL_VENDA_DOIS").Value), "#,#######0.0000000")
-                    lbl_Produto.Text &= "  Vl. Custo Gerencial: " & Format(CDbl(.Fields("VL_CUSTO_GERENCIAL").Value), "#,#### #0.00000")
+                    lbl_Produto.Text &= "  Vl. Custo Gerencial: " & Format(CDbl(.Fields("VL_CUSTO_GERENCIAL").Value), "#,######0.00000")
 
                     lbl_Unidade.Text = .Fields("DS_ABREVIATURA").Value
 
@@ -508,7 +508,7 @@ Partial Public Class frm_Pedidos_Itens
 
                     ' This resets the label text left from the previous product before the stock
                     ' figures are appended.
-                    lbl_Estoque.Text = "Vl. Mínimo Venda: " & If(IsNumeric(.Fields("VL_MINIMO_VENDA").Value), Format(CDbl(.Fields("VL_MINIMO_VENDA").Value), "#,#### #0.00000"), "")
+                    lbl_Estoque.Text = "Vl. Mínimo Venda: " & If(IsNumeric(.Fields("VL_MINIMO_VENDA").Value), Format(CDbl(.Fields("VL_MINIMO_VENDA").Value), "#,######0.00000"), "")
 
                     If exibirTextoEstoque Then
                         Dim dsEstoque As New System.Data.DataSet

@@ -309,7 +309,7 @@ Partial Public Class frm_Pedidos_Itens
             ' jumps to the handler, and the grid, header, totals and buttons below are not
             ' refreshed.
             lbl_Produto.Text = lbl_Produto.Text & "  Vl. Venda Dois: " & Format(CDbl(TbOrcamentosItens.Fields("VL_VENDA_DOIS").Value), "#,#######0.0000000")
-            lbl_Produto.Text = lbl_Produto.Text & "  Vl. Custo Gerencial: " & Format(CDbl(TbOrcamentosItens.Fields("VL_CUSTO_GERENCIAL").Value), "#,#### #0.00000")
+            lbl_Produto.Text = lbl_Produto.Text & "  Vl. Custo Gerencial: " & Format(CDbl(TbOrcamentosItens.Fields("VL_CUSTO_GERENCIAL").Value), "#,######0.00000")
 
             If Not IsDBNull(TbOrcamentosItens.Fields("NR_ITEM_ORDEM_COMPRA").Value) Then
                 txt_Cod_Item_Ordem_Compra.Text = TbOrcamentosItens.Fields("NR_ITEM_ORDEM_COMPRA").Value
@@ -317,7 +317,7 @@ Partial Public Class frm_Pedidos_Itens
 
             ' This text is kept only when the stock block below is skipped or returns no row.
             ' Otherwise the stock line replaces it.
-            lbl_Estoque.Text = "Vl. Mínimo Venda: " & If(IsNumeric(TbOrcamentosItens.Fields("VL_MINIMO_VENDA").Value), Format(CDbl(TbOrcamentosItens.Fields("VL_MINIMO_VENDA").Value), "#,#### #0.00000"), "")
+            lbl_Estoque.Text = "Vl. Mínimo Venda: " & If(IsNumeric(TbOrcamentosItens.Fields("VL_MINIMO_VENDA").Value), Format(CDbl(TbOrcamentosItens.Fields("VL_MINIMO_VENDA").Value), "#,######0.00000"), "")
 
             If Not IsDBNull(TbOrcamentosItens.Fields("DS_DESCONTO_CASCATA").Value) Then
                 lbl_PrDesconto_Cascata.Text = TbOrcamentosItens.Fields("DS_DESCONTO_CASCATA").Value

@@ -317,7 +317,7 @@ Partial Public Class frm_Pedidos_Rapido
                     ' abandoned into the Catch.
                     lbl_VlGerencial.Text = "Vl. Venda Dois: " & Format(CType(.Fields("VL_VENDA_DOIS").Value, Double), "#,#######0.0000000")
                     lbl_VlGerencial.Text += "  Vl. Custo Gerencial: " & Format(CType(.Fields("VL_CUSTO_GERENCIAL").Value, Double), "#,#####0.00000")
-                    lbl_VlGerencial.Text += "  Vl. Mínimo Venda: " & Format(CType(.Fields("VL_MINIMO_VENDA").Value, Double), "#,#### #0.00000")
+                    lbl_VlGerencial.Text += "  Vl. Mínimo Venda: " & Format(CType(.Fields("VL_MINIMO_VENDA").Value, Double), "#,######0.00000")
 
                     If IsNumeric(.Fields("VL_DESCONTO").Value) Then
                         txt_VlDesconto_Produto.Text = .Fields("VL_DESCONTO").Value

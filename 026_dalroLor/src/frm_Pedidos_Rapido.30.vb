@@ -113,7 +113,7 @@ Partial Public Class frm_Pedidos_Rapido
                     lbl_Produto.Text = .Fields("DS_MATERIAL").Value
                     lbl_VlGerencial.Text = "Vl. Venda Dois: " & Format(CDbl(.Fields("VL_VENDA_DOIS").Value), "#,#######0.0000000")
                     lbl_VlGerencial.Text = lbl_VlGerencial.Text & "  Vl. Custo Gerencial: " & Format(CDbl(.Fields("VL_CUSTO_GERENCIAL").Value), "#,#####0.00000")
-                    lbl_VlGerencial.Text = lbl_VlGerencial.Text & "  Vl. Mínimo Venda: " & If(IsNumeric(.Fields("VL_MINIMO_VENDA").Value), Format(CDbl(.Fields("VL_MINIMO_VENDA").Value), "#,#### #0.00000"), "")
+                    lbl_VlGerencial.Text = lbl_VlGerencial.Text & "  Vl. Mínimo Venda: " & If(IsNumeric(.Fields("VL_MINIMO_VENDA").Value), Format(CDbl(.Fields("VL_MINIMO_VENDA").Value), "#,######0.00000"), "")
                     lbl_Unidade.Text = .Fields("DS_ABREVIATURA").Value
                     ' When Get_Valor_Venda_Carteira(5) returns 2 the base price is VL_VENDA_DOIS;
                     ' otherwise it is VL_VENDA.

@@ -158,11 +158,11 @@ Partial Public Class frm_Pedidos_Troca_Item
                 ' The format gives seven decimals, e.g. 1234.5 shows as 1,234.5000000 under a
                 ' culture that uses commas for thousands.
                 Me.lbl_Produto.Text = Me.lbl_Produto.Text & "  Vl. Venda Dois: " & Format(CDbl(.Fields("VL_VENDA_DOIS").Value), "#,#######0.0000000")
-                Me.lbl_Produto.Text = Me.lbl_Produto.Text & "  Vl. Custo Gerencial: " & Format(CDbl(.Fields("VL_CUSTO_GERENCIAL").Value), "#,#### #0.00000")
+                Me.lbl_Produto.Text = Me.lbl_Produto.Text & "  Vl. Custo Gerencial: " & Format(CDbl(.Fields("VL_CUSTO_GERENCIAL").Value), "#,######0.00000")
 
                 ' This text is replaced below whenever stock data comes back, so the minimum price
                 ' stays visible only when no stock row is found.
-                Me.lbl_Estoque.Text = "Vl. Mínimo Venda: " & If(IsNumeric(.Fields("VL_MINIMO_VENDA").Value), Format(CDbl(.Fields("VL_MINIMO_VENDA").Value), "#,#### #0.00000"), "")
+                Me.lbl_Estoque.Text = "Vl. Mínimo Venda: " & If(IsNumeric(.Fields("VL_MINIMO_VENDA").Value), Format(CDbl(.Fields("VL_MINIMO_VENDA").Value), "#,######0.00000"), "")
 
                 Dim Ds_Retorno As New Data.DataSet
 

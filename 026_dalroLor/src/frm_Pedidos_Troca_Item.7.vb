@@ -85,7 +85,7 @@ Partial Public Class frm_Pedidos_Troca_Item
                         lbl_Produto.Text = .Fields("DS_MATERIAL").Value
                     End If
                     lbl_Produto.Text = lbl_Produto.Text + "  Vl. Venda Dois: " + Format(CDbl(.Fields("VL_VENDA_DOIS").Value), "#,#######0.0000000")
-                    lbl_Produto.Text = lbl_Produto.Text + "  Vl. Custo Gerencial: " + Format(CDbl(.Fields("VL_CUSTO_GERENCIAL").Value), "#,#### #0.00000")
+                    lbl_Produto.Text = lbl_Produto.Text + "  Vl. Custo Gerencial: " + Format(CDbl(.Fields("VL_CUSTO_GERENCIAL").Value), "#,######0.00000")
                     lbl_Unidade.Text = .Fields("DS_ABREVIATURA").Value
                     ed_VlUnitario.Text = .Fields("VL_VENDA").Value
 
@@ -100,7 +100,7 @@ Partial Public Class frm_Pedidos_Troca_Item
 
                     Call Formata_Campos()
 
-                    lbl_Estoque.Text = "Vl. Mínimo Venda: " + Format(CDbl(.Fields("VL_MINIMO_VENDA").Value), "#,#### #0.00000")
+                    lbl_Estoque.Text = "Vl. Mínimo Venda: " + Format(CDbl(.Fields("VL_MINIMO_VENDA").Value), "#,######0.00000")
 
                     Dim ds As New DataSet()
                     ds = Get_Estoque_Produto(txt_Produto.Text, Codigo_Filial, "")

@@ -524,7 +524,7 @@ Partial Public Class frm_Requisicao_Itens
 
                         txt_VlUnitario.Text = Busca_Valor_Unitario(txt_Produto.Text, .Fields("VL_VENDA").Value, frm_Requisicao.cmb_Operacao.SelectedItem.ToString(), frm_Requisicao.txt_DtEmissao.Text)
 
-                        Lbl_Estoque.Text = "Vl. Mínimo Venda: " & If(IsNumeric(.Fields("VL_MINIMO_VENDA").Value), Format(CDbl(.Fields("VL_MINIMO_VENDA").Value), "#,#### #0.00000"), "")
+                        Lbl_Estoque.Text = "Vl. Mínimo Venda: " & If(IsNumeric(.Fields("VL_MINIMO_VENDA").Value), Format(CDbl(.Fields("VL_MINIMO_VENDA").Value), "#,######0.00000"), "")
 
                         Dim Ds_Dados As New DataSet
 

@@ -72,7 +72,7 @@ Partial Public Class frm_Requisicao_Simplificada
 
                         txt_VlUnitario.Text = f.Busca_Valor_Unitario(txt_Produto.Text, .Fields("VL_VENDA").Value, cmb_Operacao.SelectedItem.ToString, Nothing)
 
-                        lbl_Estoque.Text = "Vl. Mínimo Venda: " & bib.Format(CDbl(.Fields("VL_MINIMO_VENDA").Value), "#,#### #0.00000")
+                        lbl_Estoque.Text = "Vl. Mínimo Venda: " & bib.Format(CDbl(.Fields("VL_MINIMO_VENDA").Value), "#,######0.00000")
 
                         'Buscar Estoque
 
