@@ -310,6 +310,8 @@ Public Class frm_Transferencia_Almoxarifado_Numero_Serie
             Codigo_Pesquisado = dgv_Detalhamento.CurrentRow.Cells("CD_ID").Value
 
             _linhaAtual = dgv_Detalhamento.CurrentRow.Index
+            ' The serial shown before is no baseline for this one, so opening it logs no change.
+            ReDim Vetor_Dados_Anterior(0)
             Localizar()
 
         Catch EX As Exception
