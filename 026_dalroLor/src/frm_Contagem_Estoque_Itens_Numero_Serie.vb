@@ -82,6 +82,9 @@ Public Class frm_Contagem_Estoque_Itens_Numero_Serie
 
         Try
 
+            'Alinha as Colunas do Grid
+            Call Alinha_Header()
+
             ' When opened from a lookup with a chosen code, Localizar loads the header and grid
             ' itself, and the remaining setup is skipped.
             If (frm_Nome = "CHAMOU_CADASTRO") AndAlso (Codigo_Pesquisado > 0) Then
@@ -91,9 +94,6 @@ Public Class frm_Contagem_Estoque_Itens_Numero_Serie
                 Exit Sub
 
             End If
-
-            'Alinha as Colunas do Grid
-            Call Alinha_Header()
 
             'Carrega o Cabeçalho
             Call CarregarCabecalho()

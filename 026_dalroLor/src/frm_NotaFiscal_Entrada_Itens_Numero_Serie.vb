@@ -847,8 +847,9 @@ Public Class frm_NotaFiscal_Entrada_Itens_Numero_Serie
 
     Private Sub frm_NotaFiscal_Entrada_Itens_Numero_Serie_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         Try
+            Alinha_Header()
             ' When opened from a search with a code chosen, Localizar loads the header and grid
-            ' itself, and the alignment and maximize below are skipped.
+            ' itself, and the maximize below is skipped.
             Select Case frm_Nome
                 Case "CHAMOU_CADASTRO"
                     If Codigo_Pesquisado > 0 Then
@@ -856,7 +857,6 @@ Public Class frm_NotaFiscal_Entrada_Itens_Numero_Serie
                         Exit Sub
                     End If
             End Select
-            Alinha_Header()
             Carrega_Dados_Cabecalho()
             Carrega_Grid_Itens()
             Me.WindowState = FormWindowState.Maximized

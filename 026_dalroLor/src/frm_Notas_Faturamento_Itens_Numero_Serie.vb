@@ -1057,6 +1057,8 @@ Public Class frm_Notas_Faturamento_Itens_Numero_Serie
     Private Sub frm_Notas_Faturamento_Itens_Numero_Serie_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         Try
 
+            Call Alinha_Header()
+
             Select Case frm_Nome
                 Case "CHAMOU_CADASTRO"
                     If Codigo_Pesquisado > 0 Then
@@ -1065,7 +1067,6 @@ Public Class frm_Notas_Faturamento_Itens_Numero_Serie
                     End If
             End Select
 
-            Call Alinha_Header()
             Call Carrega_Dados_Cabecalho()
             Call Carrega_Grid_Itens()
 

@@ -1045,10 +1045,10 @@ Public Class frm_Outras_Notas_Itens_Numero_Serie
     Private Sub frm_Outras_Notas_Itens_Numero_Serie_Shown(sender As Object, e As System.EventArgs) Handles Me.Shown
         Try
 
+            Call Alinha_Header()
             If frm_Nome = "CHAMOU_CADASTRO" AndAlso Codigo_Pesquisado > 0 Then
                 Call Localizar()
             Else
-                Call Alinha_Header()
                 Call Carrega_Dados_Cabecalho()
 
                 Call Carrega_Grid_Itens()

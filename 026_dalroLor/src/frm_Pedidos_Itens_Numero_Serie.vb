@@ -1279,12 +1279,13 @@ Public Class frm_Pedidos_Itens_Numero_Serie
 
         Try
 
+            Alinha_Header()
+
             Select Case frm_Nome
 
                 ' When called from the order screen with an item to show, the form loads that item
-                ' and returns at once. On this path the header alignment, maximizing and the
-                ' finalization status read below are skipped, so X_Finalizacao keeps its False
-                ' default.
+                ' and returns at once. On this path maximizing and the finalization status read
+                ' below are skipped, so X_Finalizacao keeps its False default.
                 Case "CHAMOU_CADASTRO"
 
                     If Codigo_Pesquisado > 0 Then
@@ -1294,7 +1295,6 @@ Public Class frm_Pedidos_Itens_Numero_Serie
 
             End Select
 
-            Alinha_Header()
             Carrega_Dados_Cabecalho()
 
             Carrega_Grid_Itens()

@@ -727,6 +727,8 @@ Public Class frm_Requisicao_Itens_Numero_Serie
     Private Sub frm_Requisicao_Itens_Numero_Serie_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         Try
 
+            Call Alinha_Header()
+
             Select Case frm_Nome
                 Case "CHAMOU_CADASTRO"
                     If Variaveis.Codigo_Pesquisado > 0 Then
@@ -735,8 +737,6 @@ Public Class frm_Requisicao_Itens_Numero_Serie
                     End If
 
             End Select
-
-            Call Alinha_Header()
 
             Call Carrega_Dados_Cabecalho()
 

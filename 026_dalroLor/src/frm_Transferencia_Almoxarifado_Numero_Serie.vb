@@ -63,6 +63,8 @@ Public Class frm_Transferencia_Almoxarifado_Numero_Serie
 
         Try
 
+            Alinha_Header()
+
             ' When the form is opened from the register with a code, only Localizar runs. Header,
             ' grid and maximize are skipped here, and Localizar loads header and grid itself when
             ' it finds the row.
@@ -71,7 +73,6 @@ Public Class frm_Transferencia_Almoxarifado_Numero_Serie
                 Exit Sub
             End If
 
-            Alinha_Header()
             CarregarCabecalho()
             Carrega_Grid_Itens()
             Novo(0)
