@@ -386,7 +386,7 @@ Partial Public Class frm_Ordem_Servico_Materia_Prima
                 If Not IsDBNull(.Fields("DS_UNIDADE_CONVERSAO").Value) Then
                     lbl_Unidade_Conversao.Text = .Fields("DS_UNIDADE_CONVERSAO").Value
                     lbl_Unidade_Conversao.Text &= "  (Fator de Conversão: " & Nr_Fator_Conversao & ")"
-                ElseIf CDbl(.Fields("NR_INDICE_CALCULO_QUANTIDADE_PESO").Value) > 0 Then
+                ElseIf IsNumeric(.Fields("NR_INDICE_CALCULO_QUANTIDADE_PESO").Value) AndAlso CDbl(.Fields("NR_INDICE_CALCULO_QUANTIDADE_PESO").Value) > 0 Then
                     lbl_Unidade_Conversao.Text = "(Indice de Conversão: " & Nr_Indice_Calculo_Peso_Produto & ") " &
                                                  "Qtde Convert.: " & lbl_NrQuantidade_Convertida.Text & "  " &
                                                  "Vl. Convert.: " & lbl_VlUnitario_Convertido.Text & "  "
