@@ -29,6 +29,7 @@ Partial Public Class frm_Ordem_Servico_Materia_Prima
                         & "AND (CD_MATERIAL = " & txt_Produto.Text & " OR CD_CODBARRA = '" & txt_Produto.Text & "' OR CD_IDENTIFICACAO = '" & txt_Produto.Text & "') " _
                         & "AND (X_ATIVO = 1) " _
                         & "AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
+                    Try
                     Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rs, Sql)
                     Sql = ""
 
@@ -68,6 +69,9 @@ Partial Public Class frm_Ordem_Servico_Materia_Prima
 
                     _loteServico.ValidarHabilitacaoLoteMaterial(txt_Produto.Text, Label16, txtLote, lbl_Lote, btnLote, False)
                     .Close()
+                    Finally
+                        If .State = 1 Then : .Close() : End If
+                    End Try
                 End With
 
                 rs = Nothing
