@@ -346,6 +346,9 @@ Partial Public Class frm_Ordem_Servico_Agrupamento
                 lbl_VlTotal_Servicos.Text = Format(CDbl(Ds_Servicos.Tables("DBO.TBL_ORDEM_SERVICO_SERVICOS").Compute("Sum(VL_TOTAL)", "")), "Standard")
                 lbl_NrQtde_Servicos.Text = Format(CDbl(Ds_Servicos.Tables("DBO.TBL_ORDEM_SERVICO_SERVICOS").Compute("Sum(NR_QUANTIDADE)", "")), "Standard")
                 Formata_Campos()
+            Else
+                lbl_VlTotal_Servicos.Text = Format(0, "Standard")
+                lbl_NrQtde_Servicos.Text = Format(0, "Standard")
             End If
 
             Filtro_Servicos = String.Empty
