@@ -236,7 +236,7 @@ Partial Public Class frm_Comissao_Manutencao
                                             'Verifica de é Serviço ou Material
                                             If ValidaServico(Rst.Fields("CD_MATERIAL").Value, Rst.Fields("CD_ID_ORIGEM").Value) = True Then
 
-                                                ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO_SERVICOS SET PR_COMISSAO = PR_COMISSAO + (PR_COMISSAO * ( " & Replace(Format(CDbl(txt_Para.Text), "Standard"), ",", ".") & "/100.00)) WHERE CD_ID = " & Rst.Fields("CD_ID_ORIGEM").Value,, -1)
+                                                ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO_SERVICOS SET PR_COMISSAO = PR_COMISSAO + (PR_COMISSAO * ( " & Replace(Format(CDbl(txt_Para.Text), "0.00"), ",", ".") & "/100.00)) WHERE CD_ID = " & Rst.Fields("CD_ID_ORIGEM").Value,, -1)
                                                 'Atualiza Valor COMISSAO DO PERCENTUAL DE VALOR DA VENDA
 
                                                 ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO_SERVICOS SET VL_COMISSAO = ISNULL((PR_COMISSAO/100) * (VL_TOTAL + ISNULL(VL_ISS,0) - (VL_DESCONTO_ITEM + VL_DESCONTO_RATEADO)),0) WHERE CD_ID = " & Rst.Fields("CD_ID_ORIGEM").Value,, -1)
@@ -255,7 +255,7 @@ Partial Public Class frm_Comissao_Manutencao
                                         Else
 
                                             'Percentual de Comissão por Item
-                                            ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_PDV_ITENS SET PR_COMISSAO = PR_COMISSAO + (PR_COMISSAO * ( " & Replace(Format(CDbl(txt_Para.Text), "Standard"), ",", ".") & "/100.00)) WHERE CD_ID = " & Rst.Fields("CD_ID_ORIGEM").Value,, -1)
+                                            ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_PDV_ITENS SET PR_COMISSAO = PR_COMISSAO + (PR_COMISSAO * ( " & Replace(Format(CDbl(txt_Para.Text), "0.00"), ",", ".") & "/100.00)) WHERE CD_ID = " & Rst.Fields("CD_ID_ORIGEM").Value,, -1)
                                             'Atualiza Valor COMISSAO DO PERCENTUAL DE VALOR DA VENDA
                                             ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_PDV_ITENS SET VL_COMISSAO = ISNULL((PR_COMISSAO/100) * (VL_TOTAL),0) WHERE CD_ID = " & Rst.Fields("CD_ID_ORIGEM").Value,, -1)
 
@@ -271,7 +271,7 @@ Partial Public Class frm_Comissao_Manutencao
                                             'Verifica de é Serviço ou Material
                                             If ValidaServico(Rst.Fields("CD_MATERIAL").Value, Rst.Fields("CD_ID_ORIGEM").Value) = True Then
 
-                                                ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO_SERVICOS SET PR_COMISSAO =  " & Replace(Format(CDbl(txt_Para.Text), "Standard"), ",", ".") & "  WHERE CD_ID = " & Rst.Fields("CD_ID_ORIGEM").Value,, -1)
+                                                ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO_SERVICOS SET PR_COMISSAO =  " & Replace(Format(CDbl(txt_Para.Text), "0.00"), ",", ".") & "  WHERE CD_ID = " & Rst.Fields("CD_ID_ORIGEM").Value,, -1)
                                                 'Atualiza Valor COMISSAO DO PERCENTUAL DE VALOR DA VENDA
 
                                                 ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO_SERVICOS SET VL_COMISSAO = ISNULL((PR_COMISSAO/100) * (VL_TOTAL + ISNULL(VL_ISS,0) - (VL_DESCONTO_ITEM + VL_DESCONTO_RATEADO)),0) WHERE CD_ID = " & Rst.Fields("CD_ID_ORIGEM").Value,, -1)
@@ -290,7 +290,7 @@ Partial Public Class frm_Comissao_Manutencao
                                         Else
 
                                             'Percentual de Comissão por Item
-                                            ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_PDV_ITENS SET PR_COMISSAO =   " & Replace(Format(CDbl(txt_Para.Text), "Standard"), ",", ".") & " WHERE CD_ID = " & Rst.Fields("CD_ID_ORIGEM").Value,, -1)
+                                            ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_PDV_ITENS SET PR_COMISSAO =   " & Replace(Format(CDbl(txt_Para.Text), "0.00"), ",", ".") & " WHERE CD_ID = " & Rst.Fields("CD_ID_ORIGEM").Value,, -1)
                                             'Atualiza Valor COMISSAO DO PERCENTUAL DE VALOR DA VENDA
                                             ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_PDV_ITENS SET VL_COMISSAO = ISNULL((PR_COMISSAO/100) * (VL_TOTAL),0) WHERE CD_ID = " & Rst.Fields("CD_ID_ORIGEM").Value,, -1)
 
@@ -306,7 +306,7 @@ Partial Public Class frm_Comissao_Manutencao
                                             'Verifica de é Serviço ou Material
                                             If ValidaServico(Rst.Fields("CD_MATERIAL").Value, Rst.Fields("CD_ID_ORIGEM").Value) = True Then
 
-                                                ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO_SERVICOS SET VL_COMISSAO = VL_COMISSAO + ( " & Replace(Format(CDbl(txt_Para.Text), "Standard"), ",", ".") & ") WHERE CD_ID = " & Rst.Fields("CD_ID_ORIGEM").Value,, -1)
+                                                ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO_SERVICOS SET VL_COMISSAO = VL_COMISSAO + ( " & Replace(Format(CDbl(txt_Para.Text), "0.00"), ",", ".") & ") WHERE CD_ID = " & Rst.Fields("CD_ID_ORIGEM").Value,, -1)
                                                 'Atualiza Valor COMISSAO DO PERCENTUAL DE VALOR DA VENDA
 
                                                 ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO_SERVICOS SET PR_COMISSAO = (VL_COMISSAO / (VL_TOTAL + VL_ISS))*100 WHERE CD_ID = " & Rst.Fields("CD_ID_ORIGEM").Value,, -1)
@@ -326,7 +326,7 @@ Partial Public Class frm_Comissao_Manutencao
                                         Else
 
                                             'Percentual de Comissão por Item
-                                            ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_PDV_ITENS SET VL_COMISSAO  = VL_COMISSAO + ( " & Replace(Format(CDbl(txt_Para.Text), "Standard"), ",", ".") & ")  WHERE CD_ID = " & Rst.Fields("CD_ID_ORIGEM").Value,, -1)
+                                            ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_PDV_ITENS SET VL_COMISSAO  = VL_COMISSAO + ( " & Replace(Format(CDbl(txt_Para.Text), "0.00"), ",", ".") & ")  WHERE CD_ID = " & Rst.Fields("CD_ID_ORIGEM").Value,, -1)
                                             'Atualiza Valor COMISSAO DO PERCENTUAL DE VALOR DA VENDA
                                             ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_PDV_ITENS SET PR_COMISSAO = (VL_COMISSAO / (VL_TOTAL ))*100 WHERE CD_ID = " & Rst.Fields("CD_ID_ORIGEM").Value,, -1)
 
@@ -360,7 +360,7 @@ Partial Public Class frm_Comissao_Manutencao
                                         Else
 
                                             'Percentual de Comissão por Item
-                                            ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_PDV_ITENS SET VL_COMISSAO =  ( " & Replace(Format(CDbl(txt_Para.Text), "Standard"), ",", ".") & ")  WHERE CD_ID = " & Rst.Fields("CD_ID_ORIGEM").Value,, -1)
+                                            ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_PDV_ITENS SET VL_COMISSAO =  ( " & Replace(Format(CDbl(txt_Para.Text), "0.00"), ",", ".") & ")  WHERE CD_ID = " & Rst.Fields("CD_ID_ORIGEM").Value,, -1)
                                             'Atualiza Valor COMISSAO DO PERCENTUAL DE VALOR DA VENDA
                                             ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_PDV_ITENS SET PR_COMISSAO = (VL_COMISSAO / (VL_TOTAL ))*100 WHERE CD_ID = " & Rst.Fields("CD_ID_ORIGEM").Value,, -1)
 

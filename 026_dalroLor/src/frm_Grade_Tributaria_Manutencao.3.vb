@@ -81,10 +81,11 @@ Partial Public Class frm_Grade_Tributaria_Manutencao
                                     Exit Sub
                                 End If
 
-                                ' Standard format rounds to two decimals in the current culture,
-                                ' and the comma is swapped for a dot so SQL reads it as the
-                                ' decimal point. For example, 12,5 becomes 12,50 and then 12.50.
-                                CnBanco.Execute("UPDATE DBO.TBL_GRADE_TRIBUTARIA_ITENS SET DT_ATUALIZACAO = GETDATE(), " & Grade_Atual.Ds_Campo_Tabela & " = " & Replace(Format(CDbl(txt_Para.Text), "Standard"), ",", ".") & ", CD_USUARIOAT = " & Codigo_Usuario & " WHERE CD_ID = " & dgv_Pesquisa.Rows(I).Cells("CD_ID").Value)
+                                ' The 0.00 format rounds to two decimals in the current culture,
+                                ' with no thousands separator, and the comma is swapped for a dot
+                                ' so SQL reads it as the decimal point. For example, 1234,5
+                                ' becomes 1234,50 and then 1234.50.
+                                CnBanco.Execute("UPDATE DBO.TBL_GRADE_TRIBUTARIA_ITENS SET DT_ATUALIZACAO = GETDATE(), " & Grade_Atual.Ds_Campo_Tabela & " = " & Replace(Format(CDbl(txt_Para.Text), "0.00"), ",", ".") & ", CD_USUARIOAT = " & Codigo_Usuario & " WHERE CD_ID = " & dgv_Pesquisa.Rows(I).Cells("CD_ID").Value)
 
                             Case "int", "bit"
                                 Dim Valor_De_Atualizacao As Integer = 0
