@@ -356,7 +356,7 @@ Partial Public Class frm_Compras_Ordem_Compra_Itens
                     lbl_VlUnitario_Convertido.Text = 0
                     lbl_NrQuantidade_Convertida.Visible = False
                     lbl_VlUnitario_Convertido.Visible = False
-                    Nr_Fator_Conversao = 0 : Exit Sub
+                    Nr_Fator_Conversao = 0 : .Close() : Exit Sub
                 End If
 
                 .Close()

@@ -276,6 +276,7 @@ Partial Class frm_Requisicao_Itens
                     lbl_NrQuantidade_Convertida.Visible = False
                     lbl_VlUnitario_Convertido.Visible = False
                     Nr_Fator_Conversao = 0
+                    Tb1.Close()
                     Exit Sub
                 End If
                 Tb1.Close()
