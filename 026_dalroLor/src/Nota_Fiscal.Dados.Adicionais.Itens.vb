@@ -359,6 +359,7 @@ Public Class frm_NotaFiscal_Entrada_Itens_Dados_Adicionais
                 If Me.btn_Editar.Enabled = False Then
                     If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then
                         Gravar(0)
+                        If btn_Salvar.Enabled = True Then Exit Sub
                     End If
                 End If
 

@@ -376,6 +376,7 @@ Public Class frm_Cidades
             If Not btn_Editar.Enabled Then
                If MsgBox("Salvar Registro?", vbQuestion + vbYesNo, My.Application.Info.Title) = vbYes Then
                   Call Gravar(0)
+                  If btn_Salvar.Enabled = True Then Exit Sub
                End If
             End If
          End If

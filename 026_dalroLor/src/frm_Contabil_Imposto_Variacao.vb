@@ -450,6 +450,7 @@ Public Class frm_Contabil_Imposto_Variacao
                 If btn_Editar.Enabled = False Then
                     If MsgBox("Salvar Registro?", vbQuestion + vbYesNo, My.Application.Info.Title) = vbYes Then
                         Gravar(0)
+                        If btn_Salvar.Enabled = True Then Exit Sub
                     End If
                 End If
             End If

@@ -384,6 +384,7 @@ Public Class frm_Email_Enviado
                 If Not btn_Editar.Enabled Then
                     If MsgBox("Salvar Registro?", vbYesNo + vbQuestion, My.Application.Info.Title) = vbYes Then
                         Gravar(0)
+                        If btn_Salvar.Enabled = True Then Exit Sub
                     End If
                 End If
             End If

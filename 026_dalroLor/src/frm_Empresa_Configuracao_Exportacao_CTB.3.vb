@@ -175,6 +175,7 @@ Partial Public Class frm_Empresa_Configuracao_Exportacao_CTB
                     ' discards nothing explicitly; the form is still reset below.
                     If MsgBox("Salvar Registro?", vbQuestion + vbYesNo, My.Application.Info.Title) = vbYes Then
                         Call Gravar(0)
+                        If btn_Salvar.Enabled = True Then Exit Sub
                     End If
                 End If
             End If

@@ -268,6 +268,7 @@ Public Class frm_Filial_Configuracoes_Sintegra
                 If btn_Editar.Enabled = False Then
                     If MsgBox("Salvar Registro?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, My.Application.Info.Title) = vbYes Then
                         Gravar(0)
+                        If btn_Salvar.Enabled = True Then Exit Sub
                     End If
                 End If
             End If

@@ -570,6 +570,7 @@ Public Class frm_Filial_Substituto_Tributario
                     If btn_Editar.Enabled = False Then
                         If MsgBox("Salvar Registro?", vbQuestion + vbYesNo, My.Application.Info.Title) = vbYes Then
                             Gravar(0)
+                            If btn_Salvar.Enabled = True Then Exit Sub
                         End If
                     End If
                 End If

@@ -559,6 +559,7 @@ Public Class frm_Financeiro_PEFIN_Configuracoes
 
                 If MsgBox("Salvar Registro?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then
                     Call Gravar(0)
+                    If btn_Salvar.Enabled = True Then Exit Sub
                 End If
 
             End If

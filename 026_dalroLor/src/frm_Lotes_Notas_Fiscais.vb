@@ -488,6 +488,7 @@ Public Class frm_Lotes_Notas_Fiscais
                     ' 36 is Yes/No with a question icon. 6 is Yes.
                     If MsgBox("Salvar Registro?", 36, My.Application.Info.Title) = 6 Then
                         Call Gravar(0)
+                        If btn_Salvar.Enabled = True Then Exit Sub
                     End If
                 End If
             End If

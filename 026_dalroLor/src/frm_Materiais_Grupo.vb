@@ -447,6 +447,7 @@ Public Class frm_Materiais_Grupo
                 If btn_Editar.Enabled = False Then
                     If Msgbox("Salvar Registro?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, My.Application.Info.Title) = MsgBoxResult.Yes Then
                         Call Gravar(0)
+                        If btn_Salvar.Enabled = True Then Exit Sub
                     End If
                 End If
             End If

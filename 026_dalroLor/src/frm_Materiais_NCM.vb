@@ -519,6 +519,7 @@ Public Class frm_Materiais_NCM
                 If btn_Editar.Enabled = False Then
                     If MsgBox("Salvar Registro?", vbQuestion + vbYesNo, My.Application.Info.Title) = vbYes Then
                         Gravar(0)
+                        If btn_Salvar.Enabled = True Then Exit Sub
                         If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) = True Then Exit Sub
                     End If
                 End If

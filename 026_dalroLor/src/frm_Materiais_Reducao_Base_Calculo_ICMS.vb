@@ -483,6 +483,7 @@ Public Class frm_Materiais_Reducao_Base_Calculo_ICMS
                 If btn_Editar.Enabled = False Then
                     If MsgBox("Salvar Registro?", (MsgBoxStyle.Question + MsgBoxStyle.YesNo), My.Application.Info.Title) = MsgBoxResult.Yes Then
                         Gravar(0)
+                        If btn_Salvar.Enabled = True Then Exit Sub
                         If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) = True Then Exit Sub
                     End If
                 End If

@@ -361,6 +361,7 @@ Public Class frm_Materiais_Tipo_Garantia
                 If Not btn_Novo.Enabled Then Exit Sub
                 If Not btn_Editar.Enabled AndAlso MsgBox("Salvar Registro?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, My.Application.Info.Title) = MsgBoxResult.Yes Then
                     Gravar(0)
+                    If btn_Salvar.Enabled = True Then Exit Sub
                 End If
             End If
             If Comando = 2 AndAlso TbTipo_Garantia.State = 1 Then

@@ -461,6 +461,7 @@ Public Class frm_Materiais_Transferencia_Estoque
                 If Me.btn_Editar.Enabled = False Then
                     If MsgBox("Salvar Registro?", vbQuestion + vbYesNo, My.Application.Info.Title) = vbYes Then
                         Call Gravar(0)
+                        If btn_Salvar.Enabled = True Then Exit Sub
                         If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) = True Then Exit Sub
                     End If
                 End If

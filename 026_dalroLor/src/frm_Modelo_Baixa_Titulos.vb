@@ -651,6 +651,7 @@ Public Class frm_Modelo_Baixa_Titulos
                 If btn_Editar.Enabled = False Then
                     If MsgBox("Salvar Registro?", MsgBoxStyle.YesNo + Microsoft.VisualBasic.MsgBoxStyle.Question, My.Application.Info.Title) = MsgBoxResult.Yes Then
                         Call Gravar(0)
+                        If btn_Salvar.Enabled = True Then Exit Sub
                     End If
                 End If
             End If

@@ -232,6 +232,7 @@ Public Class frm_Ordem_Servico_Servicos_Dados_Adicionais
                 If Me.btn_Editar.Enabled = False Then
                     If MsgBox("Salvar Registro?", vbQuestion + vbYesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then
                         Call Gravar(0)
+                        If btn_Salvar.Enabled = True Then Exit Sub
                     End If
                 End If
             End If

@@ -129,6 +129,7 @@ Partial Public Class frm_PDV_Configuracoes
                 If Not btn_Editar.Enabled Then
                     If MsgBox("Salvar Registro?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, My.Application.Info.Title) = MsgBoxResult.Yes Then
                         Call Gravar(0)
+                        If btn_Salvar.Enabled = True Then Exit Sub
                     End If
                 End If
             End If

@@ -414,6 +414,7 @@ Public Class frm_Pais
                 If btn_Editar.Enabled = False Then
                     If MsgBox("Salvar Registro?", CType(MsgBoxStyle.YesNo + MsgBoxStyle.Question, MsgBoxStyle), My.Application.Info.Title) = MsgBoxResult.Yes Then
                         Call Gravar(0)
+                        If btn_Salvar.Enabled = True Then Exit Sub
                     End If
                 End If
             End If

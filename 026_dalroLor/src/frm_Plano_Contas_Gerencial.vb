@@ -590,6 +590,7 @@ Public Class frm_Plano_Contas_Gerencial
                 If btn_Editar.Enabled = False Then
                     If MsgBox("Salvar Registro?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then
                         Call Gravar(0)
+                        If btn_Salvar.Enabled = True Then Exit Sub
                     End If
                 End If
             End If
