@@ -415,7 +415,7 @@ Partial Public Class frm_Ordem_Servico
                                     .Fields("DS_UNIDADE").Value = "SV"
                                     .Fields("DT_CADASTRO").Value = Busca_DataHora_Servidor(1)
                                     .Fields("DT_ATUALIZACAO").Value = Busca_DataHora_Servidor(1)
-                                    .Fields("AL_ISS").Value = Replace(CDbl(Txt_Aliquota_Iss.Text), ",", ".")
+                                    .Fields("AL_ISS").Value = CDbl(Txt_Aliquota_Iss.Text)
                                     .Fields("NR_QUANTIDADE").Value = ADODB_OS_Servico.Fields("NR_QUANTIDADE").Value
                                     .Fields("VL_UNITARIO").Value = ADODB_OS_Servico.Fields("VL_UNITARIO").Value
                                     .Fields("VL_TOTAL").Value = ADODB_OS_Servico.Fields("NR_QUANTIDADE").Value * ADODB_OS_Servico.Fields("VL_UNITARIO").Value
