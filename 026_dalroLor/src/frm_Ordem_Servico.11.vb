@@ -472,7 +472,7 @@ Partial Public Class frm_Ordem_Servico
             End If
 
             Dim pagamentoServico = New Mivorio.Empresarial.Negocios.Faturamento.PagamentoLancamentoServico(OrigemPagamento.OrdemServico, TipoPagamento.Receber, txt_Codigo.Text)
-            If Codigo_Pesquisado > 0 Then
+            If Produtos_Servicos AndAlso Codigo_Pesquisado > 0 Then
                 pagamentoServico.CopiarPagamentos(OrigemPagamento.Pedidos, Cod_Pedido_Gerado, False)
                 pagamentoServico.CopiarPagamentos(OrigemPagamento.Pedidos, Codigo_Pesquisado, False)
             Else
@@ -485,8 +485,10 @@ Partial Public Class frm_Ordem_Servico
             CnBanco.Execute("EXEC SP_RATEIO_CUSTO_PEDIDOS " & Cod_Pedido_Gerado)
             CnBanco.Execute("EXEC SP_TOTAL_PEDIDOS " & Cod_Pedido_Gerado)
 
-            CnBanco.Execute("EXEC SP_RATEIO_CUSTO_PEDIDOS " & Codigo_Pesquisado)
-            CnBanco.Execute("EXEC SP_TOTAL_PEDIDOS " & Codigo_Pesquisado)
+            If Produtos_Servicos Then
+                CnBanco.Execute("EXEC SP_RATEIO_CUSTO_PEDIDOS " & Codigo_Pesquisado)
+                CnBanco.Execute("EXEC SP_TOTAL_PEDIDOS " & Codigo_Pesquisado)
+            End If
 
 
             Call Funcoes.Verifica_Regra_Impostos(Me, Cod_Pedido_Gerado, 3)
