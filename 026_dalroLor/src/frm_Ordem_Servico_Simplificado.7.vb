@@ -160,7 +160,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
 
                 Aliquota_ICMS = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Name, "AL_ICMS_DENTRO_UF", "TBL_MATERIAIS", "CD_MATERIAL = " & ToInteger(Cod_Produto, 0), "", "")
 
-                If CDbl(Aliquota_ICMS) <= 0 Then
+                If Not IsNumeric(Aliquota_ICMS) OrElse CDbl(Aliquota_ICMS) <= 0 Then
                     If Verifica_UF_Filial_Entidade(CInt(Codigo_Filial), CInt(txt_Cliente.Text)) = True Then
                         Application.DoEvents()
                         Aliquota_ICMS = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Name, "AL_ICMS_DENTRO", "SEL_PESQUISA_UF_FILIAL_ORDEM_SERVICO", "CD_ORDEM = " & ToInteger(lbl_Cod.Text, 0), "", "")
