@@ -7,6 +7,8 @@ Partial Public Class frm_Ordem_Producao
     Private Function Get_Regra_Consumo_Sem_Tabela(ByVal Cod_Material As String, ByVal Ds_Regra As String, ByVal Nr_Quantidade As String) As String
         Dim Nr_Quantidade_Vinculo As String
         Dim Nr_Quantidade_Vinculo_Calculo As String = Nr_Quantidade
+        Dim TbGetRegraConsumoSemTabela As Recordset = Nothing
+        Dim TbCalculoConsumoFichaTecnica As Recordset = Nothing
         Try
             Dim Nr_Largura_Produto As String : Nr_Largura_Produto = 0
             Dim Nr_Altura_Produto As String : Nr_Altura_Produto = 0
@@ -21,8 +23,6 @@ Partial Public Class frm_Ordem_Producao
 
             Dim Ds_Comando As String
             Ds_Comando = String.Empty
-
-            Dim TbGetRegraConsumoSemTabela As Recordset
 
             TbGetRegraConsumoSemTabela = New Recordset
             With TbGetRegraConsumoSemTabela
@@ -63,8 +63,6 @@ Partial Public Class frm_Ordem_Producao
             frm_Principal.st_Status.Text = "Aguarde... Calculando Tabela Consumo Ficha Técnica."
             Application.DoEvents()
 
-            Dim TbCalculoConsumoFichaTecnica As Recordset
-
             TbCalculoConsumoFichaTecnica = New Recordset
             With TbCalculoConsumoFichaTecnica
                 .ActiveConnection = CnBanco
@@ -84,6 +82,8 @@ Partial Public Class frm_Ordem_Producao
 
             Get_Regra_Consumo_Sem_Tabela = Nr_Quantidade_Vinculo_Calculo
         Catch ex As Exception
+            Fechar_Recordset(TbGetRegraConsumoSemTabela)
+            Fechar_Recordset(TbCalculoConsumoFichaTecnica)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Get_Regra_Consumo_Sem_Tabela = Nr_Quantidade_Vinculo_Calculo
         End Try

@@ -240,6 +240,8 @@ Partial Public Class frm_Ordem_Producao_Terceiros
     Private Function Get_Regra_Consumo_Sem_Tabela(Cod_Material As String, Ds_Regra As String, Nr_Quantidade As String) As String
         Dim Retorno As String
         Retorno = Nr_Quantidade
+        Dim RS_DADOS_PRODUTO As Recordset = Nothing
+        Dim Rs_Quantidade_Consumo_Sem_Tabela As Recordset = Nothing
 
         Try
 
@@ -255,7 +257,7 @@ Partial Public Class frm_Ordem_Producao_Terceiros
             Dim NR_LARGURA_ITEM As String = 0
             Dim SQL As String = String.Empty
 
-            Dim RS_DADOS_PRODUTO = New Recordset
+            RS_DADOS_PRODUTO = New Recordset
             With RS_DADOS_PRODUTO
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
@@ -311,7 +313,7 @@ Partial Public Class frm_Ordem_Producao_Terceiros
             frm_Principal.st_Status.Text = "Aguarde... Calculando Tabela Consumo Ficha Técnica."
             Application.DoEvents()
 
-            Dim Rs_Quantidade_Consumo_Sem_Tabela = New Recordset
+            Rs_Quantidade_Consumo_Sem_Tabela = New Recordset
             With Rs_Quantidade_Consumo_Sem_Tabela
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
@@ -338,6 +340,8 @@ Partial Public Class frm_Ordem_Producao_Terceiros
             Return Retorno
 
         Catch ex As Exception
+            Fechar_Recordset(RS_DADOS_PRODUTO)
+            Fechar_Recordset(Rs_Quantidade_Consumo_Sem_Tabela)
             Call Trata_Erros(ex.Message & ControlChars.CrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name)
             Return Retorno
         End Try

@@ -1285,6 +1285,7 @@ Public Class frm_Ordem_Producao_Terceiros_Produto_Produzido
                         ByVal Ds_Regra As String,
                         ByVal Nr_Quantidade As String) As String
         Get_Regra_Consumo_Sem_Tabela = Nr_Quantidade
+        Dim RsComandos_SQL As ADODB.Recordset = Nothing
 
         Try
 
@@ -1298,8 +1299,7 @@ Public Class frm_Ordem_Producao_Terceiros_Produto_Produzido
                 Nr_Quantidade_Tabela As String = 0,
                 Nr_Altura_Item As String = 0,
                 Nr_Largura_Item As String = 0,
-                Comando_SQL As String = String.Empty,
-                RsComandos_SQL As ADODB.Recordset
+                Comando_SQL As String = String.Empty
 
             'Busca Dados do Produto
             RsComandos_SQL = New ADODB.Recordset
@@ -1386,6 +1386,7 @@ Public Class frm_Ordem_Producao_Terceiros_Produto_Produzido
 
         Catch ex As Exception
 
+            Fechar_Recordset(RsComandos_SQL)
             Trata_Erros(ex.Message & vbNewLine &
                         "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
 

@@ -18,6 +18,8 @@ Partial Public Class frm_Ordem_Servico_Simplificado
     Private Function Get_Regra_Consumo_Sem_Tabela(Cod_Material As String, Ds_Regra As String, Nr_Quantidade As String) As String
 
         Dim Param_Quantidade As String = Nr_Quantidade
+        Dim TbMateriais As New ADODB.Recordset
+        Dim TbDetTabelaConsumoFichaTecnica As ADODB.Recordset = Nothing
 
         Try
 
@@ -36,7 +38,6 @@ Partial Public Class frm_Ordem_Servico_Simplificado
 
             If Not IsNumeric(Cod_Material) Then Cod_Material = "NULL"
 
-            Dim TbMateriais As New ADODB.Recordset
             With TbMateriais
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -92,7 +93,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
             frm_Principal.st_Status.Text = "Aguarde... Calculando Tabela Consumo Ficha Técnica."
             Application.DoEvents()
 
-            Dim TbDetTabelaConsumoFichaTecnica As New ADODB.Recordset
+            TbDetTabelaConsumoFichaTecnica = New ADODB.Recordset
             With TbDetTabelaConsumoFichaTecnica
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -114,6 +115,8 @@ Partial Public Class frm_Ordem_Servico_Simplificado
             Get_Regra_Consumo_Sem_Tabela = Param_Quantidade
 
         Catch ex As Exception
+            Fechar_Recordset(TbMateriais)
+            Fechar_Recordset(TbDetTabelaConsumoFichaTecnica)
             Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Get_Regra_Consumo_Sem_Tabela = Param_Quantidade
         End Try
