@@ -41,6 +41,7 @@ Partial Public Class frm_Outras_Notas_Itens
                 lbl_NrQuantidade_Convertida.Visible = False
                 lbl_VlUnitario_Convertido.Visible = False
                 Nr_Fator_Conversao = 0
+                rConv.Close()
                 Exit Sub
             End If
             rConv.Close()
