@@ -377,9 +377,14 @@ Partial Public Class frm_Ordem_Servico_Materia_Prima
 
     Private Sub frm_Ordem_Servico_Materia_Prima_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
-            ' The save prompt is skipped when the simplified order form shows status 7. This
+            ' The save prompt is skipped when the calling order form shows status 7. This
             ' form's own state is not checked for that.
-            If String.IsNullOrWhiteSpace(frm_Ordem_Servico_Simplificado.ed_Status.Text) OrElse frm_Ordem_Servico_Simplificado.ed_Status.Text <> 7 Then
+            Dim Status_Ordem As String = ""
+            Select Case frm_Chamou_Detalhamento
+                Case "frm_Ordem_Servico" : Status_Ordem = frm_Ordem_Servico.ed_Status.Text
+                Case "frm_Ordem_Servico_Simplificado" : Status_Ordem = frm_Ordem_Servico_Simplificado.ed_Status.Text
+            End Select
+            If String.IsNullOrWhiteSpace(Status_Ordem) OrElse Status_Ordem <> 7 Then
                 If TbPermissoes.Fields("X_Alterar").Value = True Then
                     If btn_Editar.Enabled = False Then
                         ' btn_Editar is disabled while a record is being edited, so this asks only
