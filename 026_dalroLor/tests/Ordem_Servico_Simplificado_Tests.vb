@@ -6,7 +6,7 @@ Imports dalroLor
 
 ''' <summary>
 ''' The simplified service order screen (frm_Ordem_Servico_Simplificado) as it passes its services on to an order of
-''' services and looks up the service tax rates, against a schema of this test in the PostgreSQL test database
+''' services and looks up the service and product tax rates, against a schema of this test in the PostgreSQL test database
 ''' (SQL Server's dialect translated: DBO., WITH (NOLOCK), @@IDENTITY, GETDATE() as a date text, X_SERVICO as a flag;
 ''' the tax procedure is recorded instead of run). Each message box is answered by closing it.
 ''' </summary>
@@ -116,6 +116,34 @@ Public Class Ordem_Servico_Simplificado_Tests
             End Sub)
         Assert.Equal(11D, Inss)
         Assert.Equal(2D, Irrf)
+    End Sub
+
+    ''' <summary>
+    ''' Customer 5 is in the branch's state and product 7 has no in-state ICMS rate of its own: order 3 takes the
+    ''' in-state rate of the branch's state, 18.
+    ''' </summary>
+    <Fact>
+    Public Sub Produto_sem_aliquota_de_ICMS_usa_a_do_estado_da_filial()
+        Dim Aliquota As Object = Nothing
+        Com_Banco("CREATE TABLE TBL_ENDERECO_CIDADES (CD_CIDADE INT, DS_UF VARCHAR(2)); " &
+                  "INSERT INTO TBL_ENDERECO_CIDADES VALUES (1, 'PR'); " &
+                  "CREATE TABLE TBL_ENTIDADES (CD_ENTIDADE INT, NR_IE VARCHAR(20), CD_CIDADE INT); " &
+                  "INSERT INTO TBL_ENTIDADES VALUES (5, '9012345678', 1); " &
+                  "INSERT INTO TBL_ENTIDADES VALUES (9, '9087654321', 1); " &
+                  "CREATE TABLE TBL_EMPRESAS_FILIAIS (CD_FILIAL INT, CD_ENTIDADE INT); " &
+                  "INSERT INTO TBL_EMPRESAS_FILIAIS VALUES (1, 9); " &
+                  "CREATE TABLE TBL_MATERIAIS (CD_MATERIAL INT, AL_ICMS_DENTRO_UF NUMERIC); " &
+                  "INSERT INTO TBL_MATERIAIS VALUES (7, NULL); " &
+                  "CREATE TABLE SEL_PESQUISA_UF_FILIAL_ORDEM_SERVICO (CD_ORDEM INT, AL_ICMS_DENTRO NUMERIC); " &
+                  "INSERT INTO SEL_PESQUISA_UF_FILIAL_ORDEM_SERVICO VALUES (3, 18)",
+            Sub()
+                Using Tela = Tela_Teste.Desenhada(Of frm_Ordem_Servico_Simplificado)()
+                    Achar(Of TextBox)(Tela, "txt_Cliente").Text = "5"
+                    Achar(Of Label)(Tela, "lbl_Cod").Text = "3"
+                    Aliquota = Chamar(Tela, "Get_Aliquota_ICMS", "7", "0")
+                End Using
+            End Sub)
+        Assert.Equal("18", CStr(Aliquota))
     End Sub
 
 End Class
