@@ -388,9 +388,7 @@ Partial Public Class frm_Ordem_Producao_Controle_Lotes
             Exit Sub
         Catch ex As Exception
             ' Any error before the commit undoes the order and all its rows.
-            If RsOrc_PP IsNot Nothing AndAlso RsOrc_PP.State = ObjectStateEnum.adStateOpen Then
-                RsOrc_PP.Close()
-            End If
+            Fechar_Recordset(RsOrc_PP)
             Transacao_Cancelar(Me)
             Trata_Erros(String.Format("{0}{1}Natureza do Evento: {2}", ex.Message, vbCrLf, MethodBase.GetCurrentMethod().Name), Me.Name, Nothing)
         End Try

@@ -225,9 +225,9 @@ Partial Public Class frm_Ordem_Producao_Terceiros
             Rs_Produto_Produzido = Nothing
 
         Catch ex As Exception
-            If Ft_Consumo_Qtd IsNot Nothing AndAlso Ft_Consumo_Qtd.State = ObjectStateEnum.adStateOpen Then Ft_Consumo_Qtd.Close()
-            If Rs_Produto_Produzido IsNot Nothing AndAlso Rs_Produto_Produzido.State = ObjectStateEnum.adStateOpen Then Rs_Produto_Produzido.Close()
-            If Rs_Consumo_Ft_Ja_Existe IsNot Nothing AndAlso Rs_Consumo_Ft_Ja_Existe.State = ObjectStateEnum.adStateOpen Then Rs_Consumo_Ft_Ja_Existe.Close()
+            Fechar_Recordset(Ft_Consumo_Qtd)
+            Fechar_Recordset(Rs_Produto_Produzido)
+            Fechar_Recordset(Rs_Consumo_Ft_Ja_Existe)
             If Em_Transacao Then ConexaoBd.CnBanco.RollbackTrans()
             Call Trata_Erros(ex.Message & ControlChars.CrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name)
         End Try

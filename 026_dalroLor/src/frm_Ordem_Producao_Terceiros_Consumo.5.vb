@@ -87,9 +87,7 @@ Partial Public Class frm_Ordem_Producao_Terceiros_Consumo
 
         Catch ex As Exception
 
-            If Rst IsNot Nothing AndAlso Rst.State = 1 Then
-                Rst.Close()
-            End If
+            Fechar_Recordset(Rst)
             e.Cancel = True
 
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)

@@ -88,7 +88,7 @@ Partial Public Class frm_Ordem_Servico
 
             End If
 
-            If rsCme.State = ObjectStateEnum.adStateOpen Then rsCme.Close()
+            Fechar_Recordset(rsCme)
             rsCme = Nothing
 
             rsCme_Padrao = New Recordset
@@ -139,7 +139,7 @@ Partial Public Class frm_Ordem_Servico
 
             End If
 
-            If rsCme_Padrao.State = ObjectStateEnum.adStateOpen Then rsCme_Padrao.Close()
+            Fechar_Recordset(rsCme_Padrao)
             rsCme_Padrao = Nothing
 
             rsCme_Produto = New Recordset
@@ -195,7 +195,7 @@ Partial Public Class frm_Ordem_Servico
 
             ' If no level gives a numeric code, Cod_CME and Ds_CME keep the values the caller
             ' passed in.
-            If rsCme_Produto.State = ObjectStateEnum.adStateOpen Then rsCme_Produto.Close()
+            Fechar_Recordset(rsCme_Produto)
             rsCme_Produto = Nothing
 
         Catch ex As Exception
@@ -206,9 +206,9 @@ Partial Public Class frm_Ordem_Servico
 
         Finally
 
-            If rsCme IsNot Nothing AndAlso rsCme.State = ObjectStateEnum.adStateOpen Then rsCme.Close()
-            If rsCme_Padrao IsNot Nothing AndAlso rsCme_Padrao.State = ObjectStateEnum.adStateOpen Then rsCme_Padrao.Close()
-            If rsCme_Produto IsNot Nothing AndAlso rsCme_Produto.State = ObjectStateEnum.adStateOpen Then rsCme_Produto.Close()
+            Fechar_Recordset(rsCme)
+            Fechar_Recordset(rsCme_Padrao)
+            Fechar_Recordset(rsCme_Produto)
 
         End Try
 

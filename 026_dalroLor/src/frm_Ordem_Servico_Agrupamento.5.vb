@@ -111,7 +111,7 @@ Partial Public Class frm_Ordem_Servico_Agrupamento
                             & MethodBase.GetCurrentMethod.Name, Me.Name)
 
             Finally
-                If rs_Itens_OS IsNot Nothing AndAlso rs_Itens_OS.State = 1 Then rs_Itens_OS.Close()
+                Fechar_Recordset(rs_Itens_OS)
             End Try
         End If
     End Sub
@@ -250,7 +250,7 @@ Partial Public Class frm_Ordem_Servico_Agrupamento
                             & MethodBase.GetCurrentMethod.Name, Me.Name)
 
             Finally
-                If rs_Itens_OS IsNot Nothing AndAlso rs_Itens_OS.State = 1 Then rs_Itens_OS.Close()
+                Fechar_Recordset(rs_Itens_OS)
             End Try
         End If
     End Sub

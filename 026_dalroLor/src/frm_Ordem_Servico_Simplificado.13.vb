@@ -33,9 +33,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Busca_UF_Cliente_Pedidos = ""
         Finally
-            If (Rst_Pesquisa.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then
-                Rst_Pesquisa.Close()
-            End If
+            Fechar_Recordset(Rst_Pesquisa)
         End Try
 
     End Function
@@ -69,9 +67,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Busca_UF_Filial_Pedidos = ""
         Finally
-            If (Rst_Pesquisa.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then
-                Rst_Pesquisa.Close()
-            End If
+            Fechar_Recordset(Rst_Pesquisa)
         End Try
 
     End Function

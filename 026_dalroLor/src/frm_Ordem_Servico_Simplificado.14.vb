@@ -520,9 +520,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
                         End While
                     End If
 
-                    If rs_busca.State = ADODB.ObjectStateEnum.adStateOpen Then
-                        rs_busca.Close()
-                    End If
+                    Fechar_Recordset(rs_busca)
                     rs_busca = Nothing
                     rs_servicos_agrupada.Close()
                     rs_servicos_agrupada = Nothing

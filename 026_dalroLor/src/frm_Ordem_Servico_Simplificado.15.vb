@@ -208,7 +208,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         Finally
-            If Rst IsNot Nothing AndAlso Rst.State <> ADODB.ObjectStateEnum.adStateClosed Then Rst.Close()
+            Fechar_Recordset(Rst)
         End Try
     End Sub
 

@@ -569,7 +569,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
             ' Transacao_Iniciar or after Transacao_Finalizar, when there may be nothing to cancel.
             ' A failure there must not hide the original error reported by Trata_Erros.
             Try
-                If Rst IsNot Nothing AndAlso Rst.State = 1 Then Rst.Close()
+                Fechar_Recordset(Rst)
             Catch
             End Try
             Try

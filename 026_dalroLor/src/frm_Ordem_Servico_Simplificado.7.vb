@@ -317,8 +317,8 @@ Partial Public Class frm_Ordem_Servico_Simplificado
             Trata_Erros(Ex.Message + vbNewLine &
                         "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
         Finally
-            If Rst_CME IsNot Nothing AndAlso Rst_CME.State = ObjectStateEnum.adStateOpen Then Rst_CME.Close()
-            If TbAliq_Imp IsNot Nothing AndAlso TbAliq_Imp.State = ObjectStateEnum.adStateOpen Then TbAliq_Imp.Close()
+            Fechar_Recordset(Rst_CME)
+            Fechar_Recordset(TbAliq_Imp)
         End Try
 
     End Sub

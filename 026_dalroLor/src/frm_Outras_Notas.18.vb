@@ -176,7 +176,7 @@ Partial Public Class frm_Outras_Notas
             Dim pagamentoCopia As New PagamentoLancamentoServico(OrigemPagamento.OutrasNotas, TipoPagamento.Receber, CInt(txt_Codigo.Text))
             pagamentoCopia.CopiarPagamentos(OrigemPagamento.OutrasNotas, CInt(Codigo_Pesquisado), False)
 
-            If RSItens.State = 1 Then RSItens.Close()
+            Fechar_Recordset(RSItens)
 
             RSItens = Nothing
 

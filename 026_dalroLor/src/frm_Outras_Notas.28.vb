@@ -216,9 +216,7 @@ Partial Public Class frm_Outras_Notas
 
                 End If
             Catch ex As Exception
-                If TbCarteira IsNot Nothing AndAlso TbCarteira.State = ADODB.ObjectStateEnum.adStateOpen Then
-                    TbCarteira.Close()
-                End If
+                Fechar_Recordset(TbCarteira)
                 TbCarteira = Nothing
                 Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, ex)
             End Try
@@ -318,9 +316,7 @@ Partial Public Class frm_Outras_Notas
         Catch ex As Exception
             Trata_Erros($"{ex.Message}{vbNewLine}Natureza do Evento: {Reflection.MethodBase.GetCurrentMethod().Name}", Name, Nothing)
         Finally
-            If rsNotas.State = ADODB.ObjectStateEnum.adStateOpen Then
-                rsNotas.Close()
-            End If
+            Fechar_Recordset(rsNotas)
         End Try
     End Sub
 
