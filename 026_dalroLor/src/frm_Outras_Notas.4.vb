@@ -201,6 +201,7 @@ Partial Public Class frm_Outras_Notas
                     ' A note already flagged in X_GRAVOU_XML_FTP is not sent again unless the
                     ' caller forces it.
                     If X_Nfe_Gravado = True Then
+                        oRs.Close()
                         Cursor.Current = Cursors.Default
 
                         Exit Sub
@@ -208,6 +209,7 @@ Partial Public Class frm_Outras_Notas
 
                     ' Each missing FTP setting stops the upload before any file is read.
                     If IsDBNull(oRs.Fields("DS_ENDERECO_FTP_NFE").Value) Then
+                        oRs.Close()
                         MsgBox("Endereço FTP para Gravar Arquivos NF-e não está Configurado para a Filial Atual!" & vbCrLf &
                                "Não é Possível Gravar/Disponibilizar o XML NF-e OnLine." & vbCrLf &
                                "Verifique o Cadastro da Filial.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
@@ -218,6 +220,7 @@ Partial Public Class frm_Outras_Notas
                     End If
 
                     If IsDBNull(oRs.Fields("DS_USUARIO_FTP").Value) Then
+                        oRs.Close()
                         MsgBox("Usuário FTP para Gravar Arquivos NF-e não está Configurado para a Filial Atual!" & vbCrLf &
                                "Não é Possível Gravar/Disponibilizar o XML NF-e OnLine." & vbCrLf &
                                "Verifique o Cadastro da Filial.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
@@ -228,6 +231,7 @@ Partial Public Class frm_Outras_Notas
                     End If
 
                     If IsDBNull(oRs.Fields("DS_SENHA_FTP").Value) Then
+                        oRs.Close()
                         MsgBox("Senha FTP para Gravar Arquivos NF-e não está Configurado para a Filial Atual!" & vbCrLf &
                                "Não é Possível Gravar/Disponibilizar o XML NF-e OnLine." & vbCrLf &
                                "Verifique o Cadastro da Filial.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
@@ -317,6 +321,7 @@ Partial Public Class frm_Outras_Notas
 
                         'Não foi possivel efetuar a gravação do XML da Nota Fiscal OnLine
                     Catch ex As WebException
+                        oRs.Close()
                         If ex.Message.ToString.IndexOf("File unavailable") >= 0 Then
                             MsgBox("Pasta não Está Configurada no FTP para o Cliente/Entidade Atual!" & vbCrLf &
                                    "Não é Possível Disponibilizar o Arquivo XML/NF-e no FTP." & vbCrLf &
