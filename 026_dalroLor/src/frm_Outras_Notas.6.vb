@@ -75,9 +75,9 @@ Partial Public Class frm_Outras_Notas
             ' any other value checks it against the entry date. A True result means the save
             ' stops.
             If Nr_Metodo_Periodo_Contabil = 0 Then
-                If Funcoes.Get_Situacao_Periodo_Contabil_Fiscal(Codigo_Empresa, CInt(ed_Filial.Text), txt_DtEmissao.Text) Then Exit Sub
+                If IsNumeric(ed_Filial.Text) AndAlso Funcoes.Get_Situacao_Periodo_Contabil_Fiscal(Codigo_Empresa, CInt(ed_Filial.Text), txt_DtEmissao.Text) Then Exit Sub
             Else
-                If Funcoes.Get_Situacao_Periodo_Contabil_Fiscal(Codigo_Empresa, CInt(ed_Filial.Text), txt_DtLancamento.Text) Then Exit Sub
+                If IsNumeric(ed_Filial.Text) AndAlso Funcoes.Get_Situacao_Periodo_Contabil_Fiscal(Codigo_Empresa, CInt(ed_Filial.Text), txt_DtLancamento.Text) Then Exit Sub
             End If
 
             If ed_VlProdutos.Text > 0 AndAlso CDbl(txt_VlDesconto.Text) > CDbl(ed_VlProdutos.Text) Then Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_VlDesconto, "Valor do Desconto não pode ser Maior que o Valor Total.")
@@ -184,7 +184,7 @@ Partial Public Class frm_Outras_Notas
             If CDbl(txt_Finalidade_NFe.Text) <> 5 AndAlso CDbl(txt_Finalidade_NFe.Text) <> 6 Then Call Atualiza_Valor_Unitario_Adicional(True)
 
             ' This is only a warning. The save continues even when no document is referenced.
-            If tipoEnteGovernamental > 0 AndAlso String.IsNullOrWhiteSpace(txtTipoOperacao.Text) = False AndAlso (CDbl(txtTipoOperacao.Text) = 2 Or CDbl(txtTipoOperacao.Text) = 3) AndAlso Funcoes.Busca_Count("TBL_NOTAS_EMITIDAS_NFE_REFERENCIADA", $"CD_NOTA = {lbl_Cod.Text} ") < 1 Then
+            If tipoEnteGovernamental > 0 AndAlso String.IsNullOrWhiteSpace(txtTipoOperacao.Text) = False AndAlso (CDbl(txtTipoOperacao.Text) = 2 Or CDbl(txtTipoOperacao.Text) = 3) AndAlso (Not IsNumeric(lbl_Cod.Text) OrElse Funcoes.Busca_Count("TBL_NOTAS_EMITIDAS_NFE_REFERENCIADA", $"CD_NOTA = {lbl_Cod.Text} ") < 1) Then
                 MsgBox(" Para os lançamentos com o(s) Tipos de Op. Ente Público = 2 e 3 deverá referenciar o(s) documento(s) fiscal(is) anterior(ers) para transmitir esta nota fiscal." & vbCrLf & "Detalhamento > Referenciar DF-e Ente Governamental", vbExclamation, My.Application.Info.Title)
             End If
 
