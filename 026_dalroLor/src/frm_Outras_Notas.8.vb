@@ -452,7 +452,9 @@ Partial Public Class frm_Outras_Notas
                         Exit Try
                     Else
                         MsgBox("Nenhuma Série de Nota Fiscal está vinculada para a Filial Atual.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                        Call Loading_Principal(False)
                         Me.Close()
+                        Exit Try
                     End If
                 End If
 
@@ -495,7 +497,9 @@ Partial Public Class frm_Outras_Notas
             Call Carrega_Totais_NF()
             ' The discount percentage is the discount divided by the total, times 100. For
             ' example, 50 / 1000 * 100 = 5.
-            db_Quantidade = ((Me.txt_VlDesconto.Text / Me.ed_VlTotalNF.Text) * 100)
+            If CDbl(Me.ed_VlTotalNF.Text) <> 0 Then
+                db_Quantidade = ((Me.txt_VlDesconto.Text / Me.ed_VlTotalNF.Text) * 100)
+            End If
             Call Get_Verifica_Percentual_Desconto_FrPagto(db_Quantidade, True, 1)
 
             Controla_Botoes(4)
