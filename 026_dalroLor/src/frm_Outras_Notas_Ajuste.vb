@@ -165,6 +165,7 @@ Public Class frm_Outras_Notas_Ajuste
    End Sub
    Private Sub Atualiza_Valores()
       Dim S_S As String
+      Dim Tb_Itens As Recordset = Nothing
 
       Try
          ' Only an exact zero is rejected here. Negative values go on to the per-tax checks below.
@@ -199,11 +200,10 @@ Public Class frm_Outras_Notas_Ajuste
 
          Select Case cmb_Impotos.Text
             Case "BASE ICMS"
-               ' A negative entry may not exceed the current amount. Here an entry equal to the
-               ' base is refused (base 100.00, entry -100.00), while the cases below use a strict
-               ' comparison and accept it.
+               ' A negative entry may not exceed the current amount. An entry equal to the base is
+               ' accepted (base 100.00, entry -100.00), as in the cases below.
                If CDbl(txt_Valor.Text) < 0 Then
-                  If CDbl(frm_Outras_Notas.ed_VlBase_ICMS.Text) <= CDbl(txt_Valor.Text) * -1 Then
+                  If CDbl(frm_Outras_Notas.ed_VlBase_ICMS.Text) < CDbl(txt_Valor.Text) * -1 Then
                      MsgBox("Valor da BASE DO ICMS abaixo do Permitido. Favor Corrigir!",
                             MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, My.Application.Info.Title)
                      txt_Valor.Focus()
@@ -332,7 +332,7 @@ Public Class frm_Outras_Notas_Ajuste
          Nr_QtPercentual_Imposto = CStr(0)
          frm_Principal.st_Status.Text = "Aguarde... Pesquisando Itens do Lançamento."
          Application.DoEvents()
-         Dim Tb_Itens As New Recordset
+         Tb_Itens = New Recordset
 
          With Tb_Itens
             .ActiveConnection = ConexaoBd.CnBanco
@@ -402,6 +402,7 @@ Public Class frm_Outras_Notas_Ajuste
          Me.Close()
 
       Catch ex As Exception
+         Fechar_Recordset(Tb_Itens)
          Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
       End Try
    End Sub
