@@ -271,12 +271,12 @@ Public Class frm_Outras_Notas_Copia_Declaracao_Adicao
 
             dgv_Produtos_Entregues.DataSource = _binding
 
-            If dgv_Produtos.RowCount = 0 Then
+            If dgv_Produtos_Entregues.RowCount = 0 Then
                 st_Status.Text = "Nenhum Registro Localizado."
             Else
                 If Linha_Atual > 0 Then
-                    dgv_Produtos.Rows(0).Selected = False
-                    dgv_Produtos.Rows(Linha_Atual).Selected = True
+                    dgv_Produtos_Entregues.Rows(0).Selected = False
+                    dgv_Produtos_Entregues.Rows(Linha_Atual).Selected = True
                 End If
             End If
 
@@ -566,6 +566,9 @@ Public Class frm_Outras_Notas_Copia_Declaracao_Adicao
 
     Private Sub btn_Gerar_Arquivo_Click(sender As Object, e As EventArgs) Handles btn_Gerar_Arquivo.Click
 
+        Dim TbEntregas As ADODB.Recordset = Nothing
+        Dim Tb_Aux As ADODB.Recordset = Nothing
+
         Try
 
             ' An empty code stops the copy and clears the description label. It also marks the
@@ -587,8 +590,8 @@ Public Class frm_Outras_Notas_Copia_Declaracao_Adicao
             Dim _dataTable As DataTable = Ds_Pesquisa.Tables(0)
             Dim _dataTableChanges As DataTable = _dataTable.GetChanges
 
-            Dim TbEntregas As ADODB.Recordset = New ADODB.RecordsetClass
-            Dim Tb_Aux As ADODB.Recordset = New ADODB.RecordsetClass
+            TbEntregas = New ADODB.RecordsetClass
+            Tb_Aux = New ADODB.RecordsetClass
             Dim _sql As String = ""
             Dim _cd_item_nf As Integer = 1
 
@@ -725,10 +728,11 @@ Public Class frm_Outras_Notas_Copia_Declaracao_Adicao
 
             End With
 
-            TbEntregas = Nothing
-
         Catch ex As System.Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            Fechar_Recordset(TbEntregas)
+            Fechar_Recordset(Tb_Aux)
         End Try
 
     End Sub
