@@ -319,6 +319,7 @@ Public Class frm_Outras_Notas_Dados_Agropecuarios
             Application.DoEvents()
 
             Call Controla_Botoes(4)
+            Call Loading_Fim(False)
             frm_Principal.st_Status.Text = "Pronto."
 
         Catch ex As Exception
@@ -674,7 +675,7 @@ Public Class frm_Outras_Notas_Dados_Agropecuarios
                 Return
             End If
 
-            If dvgDefensivos.Rows.Count >= 20 Then
+            If _idDefensivoEdicao = 0 AndAlso dvgDefensivos.Rows.Count >= 20 Then
                 MsgBox("Limite Máximo de 20 Defensivos Agrícolas por NF-e Atingido.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                 Return
             ElseIf (Not IsNumeric(txtReceituario.Text)) Then
@@ -700,7 +701,7 @@ Public Class frm_Outras_Notas_Dados_Agropecuarios
             Else
                 ' INSERT
                 campos.Add("CD_LANCAMENTO_OUTRAS", txtLancamento.Text)
-                campos.Add("NR_RECEITUARIO", txtReceituario.Text)
+                campos.Add("NR_RECEITUARIO", $"'{txtReceituario.Text}'")
                 campos.Add("CD_RESPONSAVEL_TECNICO", txtResponsavelTecnico.Text)
                 campos.Add("DT_CADASTRO", "GETDATE()")
                 campos.Add("CD_USUARIO", Codigo_Usuario)
@@ -776,6 +777,8 @@ Public Class frm_Outras_Notas_Dados_Agropecuarios
                 If MsgBox("Confirma exclusão do defensivo agrícola?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = MsgBoxResult.No Then Exit Sub
 
                 Call Deleta_Dados("TBL_DEFENSIVOS_AGRICOLAS", $"CD_ID = {codigoDefensivo}")
+
+                If _idDefensivoEdicao = codigoDefensivo Then _idDefensivoEdicao = 0
 
                 ' Caso esteja na lista dos não salvos
                 If _defensivosInseridos.Contains(codigoDefensivo) Then
