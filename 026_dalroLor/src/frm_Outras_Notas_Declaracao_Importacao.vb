@@ -410,9 +410,9 @@ Public Class frm_Outras_Notas_Declaracao_Importacao
                 .Fields("DS_LOCAL_DESEMBARACO").Value = txt_Local_Desembaraco.Text
                 .Fields("DS_UF_DESEMBARACO").Value = txt_UF_Desembaraco.Text
 
-                ' This is written only when the text is a valid date. Clearing the field on an
-                ' existing record leaves the stored date unchanged.
-                If IsDate(txt_DtDesembaraco.Text) Then .Fields("DT_DESEMBARACO").Value = txt_DtDesembaraco.Text
+                ' This is written only when the text is a valid date. Otherwise NULL is stored,
+                ' like the other optional fields.
+                If IsDate(txt_DtDesembaraco.Text) Then .Fields("DT_DESEMBARACO").Value = txt_DtDesembaraco.Text Else .Fields("DT_DESEMBARACO").Value = DBNull.Value
 
                 .Fields("CD_EXPORTADOR").Value = txt_CodExportador.Text
 
@@ -781,13 +781,13 @@ Public Class frm_Outras_Notas_Declaracao_Importacao
 
             Call Carrega_Dados_Cabecalho()
 
-            Variaveis.Codigo_Pesquisado = CLng(Me.ed_Nota.Text)
-
-            If Not IsNumeric(Variaveis.Codigo_Pesquisado) Then
+            If Not IsNumeric(Me.ed_Nota.Text) Then
 
                 Call Novo(0)
 
             Else
+
+                Variaveis.Codigo_Pesquisado = CLng(Me.ed_Nota.Text)
 
                 ' lbl_ID briefly holds the note code. Localizar replaces it with CD_ID when a row
                 ' exists.
