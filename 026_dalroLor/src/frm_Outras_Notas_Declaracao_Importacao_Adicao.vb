@@ -245,7 +245,7 @@ Public Class frm_Outras_Notas_Declaracao_Importacao_Adicao
             ' A saved record is reloaded from the database. An unsaved one is reset to an empty
             ' new entry.
             If IsNumeric(lbl_ID.Text) Then
-                Codigo_Pesquisado = lbl_ID.Text
+                Codigo_Pesquisado = ed_Item.Text
                 Localizar()
             Else
                 Type_Cast(Me)
@@ -277,9 +277,9 @@ Public Class frm_Outras_Notas_Declaracao_Importacao_Adicao
                 ' ----------------------------------------------------
                 ' Exclui Cabeçalho
                 ' ----------------------------------------------------
-                Deleta_Dados("TBL_NOTAS_EMITIDAS_DECLARACAO_IMPORTACAO_ADICOES", "(CD_DECLARACAO = " + Codigo_Numerico(ed_Declaracao.Text) + ") AND (CD_ITEM = " + Codigo_Numerico(ed_Item.Text) + ")")
+                Deleta_Dados("TBL_NOTAS_EMITIDAS_DECLARACAO_IMPORTACAO_ADICOES", "(CD_NOTA = " + Codigo_Numerico(ed_Nota.Text) + ") AND (CD_DECLARACAO = " + Codigo_Numerico(ed_Declaracao.Text) + ") AND (CD_ITEM = " + Codigo_Numerico(ed_Item.Text) + ")")
 
-                ' The delete above removes rows by declaration and item number. It runs before the
+                ' The delete above removes rows by note, declaration and item number. It runs before the
                 ' renumbering, so the gap it leaves is what Atualiza_Item closes. The row index
                 ' drops by one so the grid reloads with the row above the deleted one selected.
                 ' After deleting the first row the index becomes -1, and Carrega_Grid_Itens then
@@ -468,8 +468,8 @@ Public Class frm_Outras_Notas_Declaracao_Importacao_Adicao
     End Sub
     Private Sub Localizar()
         Try
-            ' Codigo_Pesquisado acts only as a nonzero go signal; the query below does not use its
-            ' value. Callers that only need a reload set it to any nonzero number.
+            ' Codigo_Pesquisado acts as a nonzero go signal and names the item to show. When no
+            ' row has that item, the first row of the declaration is shown.
             If Codigo_Pesquisado = 0 Then
                 Exit Sub
             End If
@@ -497,6 +497,7 @@ Public Class frm_Outras_Notas_Declaracao_Importacao_Adicao
                 ' Localiza
                 '---------------------------------------------------------
                 .Open("SELECT * FROM DBO.SEL_NOTAS_EMITIDAS_DECLARACAO_IMPORTACAO_ADICOES WHERE (CD_NOTA = " + Codigo_Numerico(ed_Nota.Text) + ") AND (CD_DECLARACAO = " + Codigo_Numerico(ed_Declaracao.Text) + ")", , CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockPessimistic)
+                Dim Item_Pesquisado As String = Codigo_Numerico(CStr(Codigo_Pesquisado))
                 ' Reset, so that a later call without a new code does nothing.
                 Codigo_Pesquisado = 0
                 '---------------------------------------------------------
@@ -505,6 +506,10 @@ Public Class frm_Outras_Notas_Declaracao_Importacao_Adicao
                 If .RecordCount <= 0 Then
                     Loading_Fim()
                     Exit Sub
+                End If
+                .Find("CD_ITEM = " + Item_Pesquisado)
+                If .EOF Then
+                    .MoveFirst()
                 End If
                 '-------------------------------------------------
                 ' Carrega Dados
