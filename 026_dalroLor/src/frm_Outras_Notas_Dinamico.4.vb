@@ -115,8 +115,8 @@ Partial Public Class frm_Outras_Notas_Dinamico
                                                                                                 .CodigoUsuarioAtualizou = Codigo_Usuario,
                                                                                                 .CodigoHistorico = codigoHistoricoDevolucao,
                                                                                                 .CodigoOrigemDados = 15,
-                                                                                                .DataLancamento = Format(_dataEmissaoNf, "dd-MM-yyyy hh:mm:ss"),
-                                                                                                .DataContabil = Format(_dataEmissaoNf, "dd-MM-yyyy hh:mm:ss"),
+                                                                                                .DataLancamento = Format(_dataEmissaoNf, "dd-MM-yyyy HH:mm:ss"),
+                                                                                                .DataContabil = Format(_dataEmissaoNf, "dd-MM-yyyy HH:mm:ss"),
                                                                                                 .Observacao = observacao.Trim(),
                                                                                                 .NumeroDocumento = _documentoFiscalNf,
                                                                                                 .ValorEntrada = Replace(Convert.ToDouble(_valorTotalNf) - Convert.ToDouble(_valorFreteNf) - Convert.ToDouble(_valorFreteFob), ",", "."),
@@ -153,6 +153,7 @@ Partial Public Class frm_Outras_Notas_Dinamico
                                         ' only when the wallet allows it.
                                         If adiantamento > 0 AndAlso _baixarParcelaDevolucao Then
                                             Dim codigoBaixaDevolucao As Integer
+                                            Dim inseriuBaixa As Boolean = False
                                             ' Spreads the return total across open instalments in
                                             ' query order, capping each write-off at the
                                             ' instalment's balance. For a total of 500 and
@@ -164,6 +165,7 @@ Partial Public Class frm_Outras_Notas_Dinamico
                                                 frm_Principal.st_Status.Text = "Aguarde ... Gerando Baixa Título Devolução."
                                                 Application.DoEvents()
                                                 If _baixarParcelaDevolucaoCarteiraNotaFiscal Then 'somente se a parcela não estive baixada com os valores iguais...
+                                                    inseriuBaixa = True
                                                     ' Origin 29 and currency 1. The payment date is the
                                                     ' invoice's issue date, and the amount is the
                                                     ' smaller of the remaining amount and the
@@ -194,7 +196,7 @@ Partial Public Class frm_Outras_Notas_Dinamico
                                                 ' gives 0.
                                                 valorDisponivelParaAdiantamento = If(Convert.ToDouble(valorDisponivelParaAdiantamento) >= Convert.ToDouble(adiantamento), Convert.ToDouble(valorDisponivelParaAdiantamento) - Convert.ToDouble(adiantamento), 0)
                                             End If
-                                            If X_Contabilizar = True Then
+                                            If X_Contabilizar = True AndAlso inseriuBaixa Then
                                                 frm_Principal.st_Status.Text = "Aguarde... Gerando Lançamentos Contabeis - Devolução."
                                                 Application.DoEvents()
                                                 ' A numeric sale code posts against the sale with
