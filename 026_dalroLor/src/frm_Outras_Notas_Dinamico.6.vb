@@ -81,6 +81,9 @@ Partial Public Class frm_Outras_Notas_Dinamico
                 Verifica_Forma_Pagamento = False
             End If
 
+            Rst_Tabela.Close()
+            Rst_Tabela = Nothing
+
         Catch vErro As Exception
             Trata_Erros(vErro.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
@@ -182,11 +185,9 @@ Partial Public Class frm_Outras_Notas_Dinamico
                     End If
 
                     If dgv_Nota.Rows(Nr_Linha_Grid_NF).Cells("CD_STATUS_NFE_RETORNO").Value = 100 Then
-                        If MsgBox("Deseja Imprimir a Danfe?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = vbNo Then
-                            Exit Sub
+                        If MsgBox("Deseja Imprimir a Danfe?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = vbYes Then
+                            Call Relatorio_Danfe(Ds_Nota, dgv_Nota.Rows(Nr_Linha_Grid_NF).Cells("NR_DOCUMENTO").Value, dgv_Nota.Rows(Nr_Linha_Grid_NF).Cells("CD_LANCAMENTO").Value)
                         End If
-
-                        Call Relatorio_Danfe(Ds_Nota, dgv_Nota.Rows(Nr_Linha_Grid_NF).Cells("NR_DOCUMENTO").Value, dgv_Nota.Rows(Nr_Linha_Grid_NF).Cells("CD_LANCAMENTO").Value)
                     End If
                 End If
 
