@@ -52,6 +52,7 @@ Partial Public Class frm_Outras_Notas_Dinamico
 
                             frm_Principal.st_Status.Text = "Aguarde... Verificando Agrotóxicos."
                             Application.DoEvents()
+                            Ds_Endereco_Entrega_Embalagem = ""
                             If Busca_Count("SRE_NFE_OUTRAS_NOTAS_DANFE_PRODUTOS", "CD_LANCAMENTO = " & Cod_Lancamento_NF & " AND X_AGROTOXICO = 1") > 0 Then
                                 frm_Principal.st_Status.Text = "Aguarde... Buscando Endereço de Entrega Embalagens."
                                 Application.DoEvents()
