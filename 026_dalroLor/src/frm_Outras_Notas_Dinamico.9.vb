@@ -333,9 +333,9 @@ Partial Public Class frm_Outras_Notas_Dinamico
                     e.Cancel = True
                     Exit Sub
                 End If
-                ' A blank or non-date initial date makes CDate throw here, which goes to the Catch
-                ' instead of showing the range error.
-                If CDate(txt_DtEmissao_Final.Text) < CDate(txt_DtEmissao_Inicial.Text) Then
+                ' A blank or non-date initial date skips the range comparison, so only a readable
+                ' initial date is compared with the final date.
+                If IsDate(txt_DtEmissao_Inicial.Text) AndAlso CDate(txt_DtEmissao_Final.Text) < CDate(txt_DtEmissao_Inicial.Text) Then
                     ' The range error only shows an icon. e.Cancel stays False, so focus may leave
                     ' with the final date earlier than the initial date.
                     Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_DtEmissao_Final, "A Data de Emissão Final deve ser Maior que a Data de Emissão Inicial.", ErrorIconAlignment.MiddleLeft)
