@@ -68,6 +68,7 @@ Partial Public Class frm_Outras_Notas_Itens
                         If Not usuarioServico.ValidarPermissaoAlmoxarifado(txt_Almoxarifado.Text) Then
                             Provider_Erro(frm_Principal.ErrorProvider, txt_Almoxarifado, "Nenhum Registro Encontrado com este Código.", ErrorIconAlignment.MiddleLeft)
                             lbl_Almoxarifado.Text = ""
+                            .Close()
                             Exit Sub
                         End If
 
