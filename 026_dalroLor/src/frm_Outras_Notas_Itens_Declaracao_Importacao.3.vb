@@ -143,7 +143,7 @@ Partial Public Class frm_Outras_Notas_Itens_Declaracao_Importacao
         Catch ex As Exception
             MsgBox(Err.Number)
             ' Discards the pending AddNew or edit so the recordset is not left mid-update.
-            TbImportacao.CancelUpdate()
+            If TbImportacao.State = 1 Then TbImportacao.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
 
@@ -212,6 +212,7 @@ Partial Public Class frm_Outras_Notas_Itens_Declaracao_Importacao
             If Not IsDBNull(TbImportacao.Fields("DS_LOGINAT").Value) Then lbl_UsuarioAt.Text = TbImportacao.Fields("DS_LOGINAT").Value
             Call Formata_Campos()
             Call Controla_Botoes(4)
+            Call Loading_Fim(False)
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
