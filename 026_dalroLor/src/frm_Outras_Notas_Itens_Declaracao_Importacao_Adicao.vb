@@ -264,7 +264,7 @@ Public Class frm_Outras_Notas_Itens_Declaracao_Importacao_Adicao
 
                     Loading_Inicia(False)
 
-                    Deleta_Dados("TBL_NOTAS_EMITIDAS_ITENS_DECLARACAO_IMPORTACAO_ADICOES", "(CD_ITEM_NF = " & ed_Item_NF.Text & ") AND (CD_ITEM = " & ed_Item.Text & ")")
+                    Deleta_Dados("TBL_NOTAS_EMITIDAS_ITENS_DECLARACAO_IMPORTACAO_ADICOES", "(CD_NOTA = " & ed_Nota.Text & ") AND (CD_ITEM_NF = " & ed_Item_NF.Text & ") AND (CD_ITEM = " & ed_Item.Text & ")")
 
                     Linha_Atual -= 1
 
@@ -285,7 +285,9 @@ Public Class frm_Outras_Notas_Itens_Declaracao_Importacao_Adicao
                     If IsNumeric(txt_Soma) Then
                         If CDbl(txt_Soma) > 0 Then
                             ConexaoBd.CnBanco.Execute("SP_TOTAL_NOTAS_EMITIDAS " & frm_Outras_Notas.lbl_Cod.Text)
-                            ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_EMITIDAS SET VL_TOTAL = " & Replace(CStr(CDbl(txt_Soma)), ",", ".") & " WHERE CD_NOTA = " & frm_Outras_Notas.lbl_Cod.Text)
+                            If X_Nota_Importacao = True Then
+                                ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_EMITIDAS SET VL_TOTAL = " & Replace(CStr(CDbl(txt_Soma)), ",", ".") & " WHERE CD_NOTA = " & frm_Outras_Notas.lbl_Cod.Text)
+                            End If
 
                         Else
                             ConexaoBd.CnBanco.Execute("SP_TOTAL_NOTAS_EMITIDAS " & frm_Outras_Notas.lbl_Cod.Text)
@@ -585,6 +587,8 @@ Public Class frm_Outras_Notas_Itens_Declaracao_Importacao_Adicao
                 End If
 
             End With
+
+            Loading_Fim(False)
 
             Controla_Botoes(4)
 
