@@ -164,7 +164,7 @@ Public Class frm_Outras_Notas_Itens_Exportacao_Draw
             ' A record that exists is reloaded from the database, discarding edits. An unsaved
             ' entry is simply cleared.
             If IsNumeric(lbl_ID.Text) = True Then
-                Codigo_Pesquisado = lbl_ID.Text
+                Codigo_Pesquisado = ed_Item.Text
                 Call Localizar()
             Else
                 Call Type_Cast(Me)
@@ -255,6 +255,7 @@ Public Class frm_Outras_Notas_Itens_Exportacao_Draw
                 If IsNumeric(lbl_ID.Text) = False Then
                     .AddNew()
                     .Fields("CD_USUARIO").Value = Codigo_Usuario
+                    .Fields("DT_CADASTRO").Value = Funcoes.Busca_DataHora_Servidor(4)
                     ' The item number is looked up again at save time, not taken from the value
                     ' shown when the form was cleared.
                     ed_Item.Text = Funcoes.Busca_MaxItem("CD_ITEM", "TBL_NOTAS_EMITIDAS_ITENS_EXPORTACAO", ("CD_NOTA = " & Val(frm_Outras_Notas.lbl_Cod.Text) & " AND CD_ITEM_NF = " & CDbl(ed_Item_NF.Text)))
@@ -263,7 +264,6 @@ Public Class frm_Outras_Notas_Itens_Exportacao_Draw
                 .Fields("CD_ITEM_NF").Value = ed_Item_NF.Text
                 .Fields("CD_ITEM").Value = ed_Item.Text
                 .Fields("CD_USUARIOAT").Value = Codigo_Usuario
-                .Fields("DT_CADASTRO").Value = Funcoes.Busca_DataHora_Servidor(4)
                 .Fields("DT_ATUALIZACAO").Value = Funcoes.Busca_DataHora_Servidor(4)
                 If Trim(txt_NrDeclaracao.Text) <> "" Then
                     .Fields("NR_DRAW").Value = txt_NrDeclaracao.Text
@@ -346,6 +346,7 @@ Public Class frm_Outras_Notas_Itens_Exportacao_Draw
                 txt_VlFrete_NF.Text = .Fields("NR_QUANTIDADE_EXPORTACAO").Value
                 Call Formata_Campos()
             End With
+            Call Loading_Fim(False)
             Call Controla_Botoes(4)
 
             frm_Principal.st_Status.Text = "Pronto."
