@@ -333,7 +333,7 @@ Public Class frm_Outras_Notas_NF_Produtor_Rerenciado
                 If .State = 0 Then
                     'Caso o recordset esteja fechado, abre o mesmo.
                     ssql = "SELECT * FROM DBO.TBL_NOTAS_EMITIDAS_NF_PRODUTOR_REFERENCIADO WHERE (CD_NOTA = 0)"
-                    .Open(ssql, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockBatchOptimistic)
+                    .Open(ssql, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
                     ssql = vbNullString
                 End If
 
@@ -442,7 +442,7 @@ Public Class frm_Outras_Notas_NF_Produtor_Rerenciado
                 If .State = 1 Then .Close()
 
                 ssql = "SELECT * FROM DBO.SEL_NOTAS_EMITIDAS_NF_PRODUTOR_REFERENCIADO WHERE (CD_NOTA = " & Codigo_Pesquisado & ")"
-                .Open(ssql, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockBatchOptimistic)
+                .Open(ssql, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
 
                 ' Cleared right after use, so a later call without a new code does nothing.
                 Codigo_Pesquisado = 0
