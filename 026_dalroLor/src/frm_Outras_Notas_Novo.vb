@@ -182,7 +182,7 @@ Partial Public Class frm_Outras_Notas
         sql.AppendLine("With SomeName As (")
         sql.AppendLine("    SELECT CD_ITEM,")
         sql.AppendLine("        CD_NOTA,")
-        sql.AppendLine("        ROW_NUMBER() OVER (ORDER BY (SELECT NULL)) AS RN")
+        sql.AppendLine("        ROW_NUMBER() OVER (ORDER BY CD_ITEM) AS RN")
         sql.AppendLine("    FROM TBL_NOTAS_EMITIDAS_ITENS")
         sql.AppendLine($"    WHERE CD_NOTA = {codigoNota}")
         sql.AppendLine(") UPDATE SomeName SET CD_ITEM=RN")
@@ -309,6 +309,7 @@ Partial Public Class frm_Outras_Notas
     Private Function verificaConfiguracoesQDrive() As Boolean
         Dim database As New ADODB.Recordset
         Dim sql As String = String.Empty
+        Try
         With database
             .ActiveConnection = ConexaoBd.CnBanco
             .CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -329,6 +330,9 @@ Partial Public Class frm_Outras_Notas
             End If
 
         End With
+        Finally
+            Fechar_Recordset(database)
+        End Try
     End Function
 
     Private Sub Atualiza_ChaveNFe_Entrada(ByVal Cod_Lancamento_OutrasNF As String)
@@ -348,6 +352,7 @@ Partial Public Class frm_Outras_Notas
                       " FROM DBO.SEL_NOTAS_EMITIDAS" & _
                       " WHERE (CD_NOTA = " & codigoNota & ")"
                 .Open(Sql, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockReadOnly)
+                Try
                 Codigo_Pesquisado = 0
                 Sql = String.Empty
 
@@ -365,7 +370,9 @@ Partial Public Class frm_Outras_Notas
                         cmd.Execute()
                     End If
                 End If
+                Finally
                 .Close()
+                End Try
             End With
 
             dba_Busca_ChaveNFE = Nothing
