@@ -32,9 +32,9 @@ Partial Public Class frm_Outras_Notas_Parcelas
                 '-----------------------------------------------------
                 'Seta Permissões
                 '-----------------------------------------------------
-                If TbPermissoes.Fields("INCLUIR").Value = False And _
+                If .EOF OrElse (TbPermissoes.Fields("INCLUIR").Value = False And _
                    TbPermissoes.Fields("EXCLUIR").Value = False And _
-                   TbPermissoes.Fields("ALTERAR").Value = False Then
+                   TbPermissoes.Fields("ALTERAR").Value = False) Then
 
                     ' Appends the notice to the title only when all three rights are false.
                     Me.Text = Me.Text & " (Você não tem permissão de inclusão, alteração e exclusão neste módulo)"
@@ -89,9 +89,9 @@ Partial Public Class frm_Outras_Notas_Parcelas
 
             ' With no insert, edit or delete right, the screen stays read-only whatever Comando
             ' asks for. Cancelar is left as it was.
-            If TbPermissoes.Fields("INCLUIR").Value = False And _
+            If TbPermissoes.EOF OrElse (TbPermissoes.Fields("INCLUIR").Value = False And _
                TbPermissoes.Fields("EXCLUIR").Value = False And _
-               TbPermissoes.Fields("ALTERAR").Value = False Then
+               TbPermissoes.Fields("ALTERAR").Value = False) Then
 
                 Habilita_Campo(2, Me)
 
@@ -114,9 +114,9 @@ Partial Public Class frm_Outras_Notas_Parcelas
                             Habilita_Campo(1, Me)
 
                             btn_Salvar.Enabled = True
-                            ' Delete is enabled together with Save here, and it depends on
-                            ' INCLUIR, not on EXCLUIR.
-                            btn_Excluir.Enabled = True
+                            ' Delete is enabled together with Save here only when EXCLUIR
+                            ' also allows it.
+                            btn_Excluir.Enabled = (TbPermissoes.Fields("EXCLUIR").Value = True)
                         Else
                             Habilita_Campo(2, Me)
 
@@ -239,7 +239,7 @@ Partial Public Class frm_Outras_Notas_Parcelas
                 End If
 
             Else
-                If TbPermissoes.Fields("ALTERAR").Value = True Then
+                If Not TbPermissoes.EOF AndAlso TbPermissoes.Fields("ALTERAR").Value = True Then
                     ' AndAlso means the question is asked only when Editar is disabled, which is
                     ' while the record is being edited.
                     If Not btn_Editar.Enabled AndAlso _
