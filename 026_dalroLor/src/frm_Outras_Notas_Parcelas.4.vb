@@ -156,7 +156,7 @@ Partial Public Class frm_Outras_Notas_Parcelas
                         "FROM NotaEmitidaParcelas " + _
                         "WHERE " + _
                         "NotaEmitidaParcelas.Nota = " + CStr(Val(ed_Nota.Text)) + _
-                        ";"
+                        " ORDER BY Parcela;"
 
                 Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbParcelas, StrSql)
                 StrSql = String.Empty
@@ -167,13 +167,13 @@ Partial Public Class frm_Outras_Notas_Parcelas
                     Contador = 1
                     .MoveFirst()
                     Do While Not .EOF
-                        ' Each row is matched by Nota and VlParcela only, so Parcela numbers run
-                        ' from 1 upward in the order the recordset returns rows, and this query
-                        ' has no ORDER BY.
+                        ' Each row is matched by Nota, its current Parcela and VlParcela, so Parcela
+                        ' numbers run from 1 upward in the order of the current Parcela numbers.
                         CnBanco.Execute("UPDATE NotaEmitidaParcelas SET " & _
                                         "NotaEmitidaParcelas.Parcela = " & Contador & _
                                         " WHERE NotaEmitidaParcelas.Nota = " & Val(ed_Nota.Text) & _
-                                        " AND NotaEmitidaParcelas.VlParcela = " & .Fields("VlParcela").Value & ";")
+                                        " AND NotaEmitidaParcelas.Parcela = " & Convert.ToString(.Fields("Parcela").Value, System.Globalization.CultureInfo.InvariantCulture) & _
+                                        " AND NotaEmitidaParcelas.VlParcela = " & Convert.ToString(.Fields("VlParcela").Value, System.Globalization.CultureInfo.InvariantCulture) & ";")
                         Contador = Contador + 1
                         .MoveNext()
                     Loop
