@@ -63,14 +63,8 @@ Partial Public Class frm_Outras_Notas_Parcelas
                 ' percentage is above 0; a missing or non-numeric percentage counts as 0.
                 If CmpFunrural > 0 Then
 
-                    ' Both the levy on the invoice and a levy recomputed from the supplier's
-                    ' percentage on the product value are taken off; products of 1000 at 1.5%
-                    ' remove a further 15.
+                    ' Only the levy on the invoice is taken off.
                     VlTotalNF = VlTotalNF - frm_Outras_Notas.ed_VlFunrural.Text
-
-                    Dim VlFunrural As String = (frm_Outras_Notas.ed_VlProdutos.Text * CmpFunrural) / 100
-
-                    VlTotalNF = VlTotalNF - VlFunrural
 
                 End If
             End If
@@ -233,9 +227,12 @@ Partial Public Class frm_Outras_Notas_Parcelas
                                                                                   "DT_Vencimento, Vlr_Duplicata) VALUES " & _
                                                                                   "('" & Replace(ed_Nota.Text, "'", "''") & "', " & _
                                                                                   "" & Tb_Parcelas.Fields("NUMPARC").Value & ", " & _
+                                                                                  "" & Val(frm_Outras_Notas.txt_Entidade.Text) & ", " & _
                                                                                   "" & Variaveis.Codigo_Usuario & ", " & _
+                                                                                  "Format('" & Funcoes.Busca_DataHora_Servidor(4) & "', 'mm/dd/yyyy'), " & _
                                                                                   "" & Variaveis.Codigo_Usuario & ", " & _
-                                                                                  "Format('" & Funcoes.Busca_DataHora_Servidor(4).AddDays(Tb_Parcelas.Fields("DIAS").Value) & "', 'mm/dd/yyyy'), " & _
+                                                                                  "Format('" & Funcoes.Busca_DataHora_Servidor(4) & "', 'mm/dd/yyyy'), " & _
+                                                                                  "Format('" & CDate(frm_Outras_Notas.txt_DtEmissao.Text) & "', 'mm/dd/yyyy'), " & _
                                                                                   "Format('" & CDate(NewDta) & "', 'mm/dd/yyyy'), " & _
                                                                                   "Replace('" & VlParcela + MaisUmCentavo + VlRestoExistePorParcela & "', ',', '.'))")
                             Else
@@ -245,9 +242,12 @@ Partial Public Class frm_Outras_Notas_Parcelas
                                                                                   "DT_Vencimento, Vlr_Duplicata) VALUES " & _
                                                                                   "('" & Replace(ed_Nota.Text, "'", "''") & "', " & _
                                                                                   "" & Tb_Parcelas.Fields("NUMPARC").Value & ", " & _
+                                                                                  "" & Val(frm_Outras_Notas.txt_Entidade.Text) & ", " & _
                                                                                   "" & Variaveis.Codigo_Usuario & ", " & _
+                                                                                  "Format('" & Funcoes.Busca_DataHora_Servidor(4) & "', 'mm/dd/yyyy'), " & _
                                                                                   "" & Variaveis.Codigo_Usuario & ", " & _
-                                                                                  "Format('" & Funcoes.Busca_DataHora_Servidor(4).AddDays(Tb_Parcelas.Fields("DIAS").Value) & "', 'mm/dd/yyyy'), " & _
+                                                                                  "Format('" & Funcoes.Busca_DataHora_Servidor(4) & "', 'mm/dd/yyyy'), " & _
+                                                                                  "Format('" & CDate(frm_Outras_Notas.txt_DtEmissao.Text) & "', 'mm/dd/yyyy'), " & _
                                                                                   "Format('" & CDate(frm_Outras_Notas.txt_DtEmissao.Text).AddDays(Tb_Parcelas.Fields("DIAS").Value) & "', 'mm/dd/yyyy'), " & _
                                                                                   "Replace('" & VlParcela + MaisUmCentavo + VlRestoExistePorParcela & "', ',', '.'))")
                             End If
@@ -257,9 +257,12 @@ Partial Public Class frm_Outras_Notas_Parcelas
                                                                                            "DT_Vencimento, Vlr_Duplicata) VALUES " & _
                                                                                            "('" & Replace(ed_Nota.Text, "'", "''") & "', " & _
                                                                                            "" & Tb_Parcelas.Fields("NUMPARC").Value & ", " & _
+                                                                                           "" & Val(frm_Outras_Notas.txt_Entidade.Text) & ", " & _
                                                                                            "" & Variaveis.Codigo_Usuario & ", " & _
+                                                                                           "Format('" & Funcoes.Busca_DataHora_Servidor(4) & "', 'mm/dd/yyyy'), " & _
                                                                                            "" & Variaveis.Codigo_Usuario & ", " & _
-                                                                                           "Format('" & Funcoes.Busca_DataHora_Servidor(4).AddDays(Tb_Parcelas.Fields("DIAS").Value) & "', 'mm/dd/yyyy'), " & _
+                                                                                           "Format('" & Funcoes.Busca_DataHora_Servidor(4) & "', 'mm/dd/yyyy'), " & _
+                                                                                           "Format('" & CDate(frm_Outras_Notas.txt_DtEmissao.Text) & "', 'mm/dd/yyyy'), " & _
                                                                                            "Format('" & CDate(frm_Outras_Notas.txt_DtEmissao.Text).AddDays(Tb_Parcelas.Fields("DIAS").Value) & "', 'mm/dd/yyyy'), " & _
                                                                                            "Replace('" & VlParcela + MaisUmCentavo + VlRestoExistePorParcela & "', ',', '.'))")
                         End If
