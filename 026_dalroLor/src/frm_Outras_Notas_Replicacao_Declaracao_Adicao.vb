@@ -459,6 +459,8 @@ Public Class frm_Outras_Notas_Replicacao_Declaracao_Adicao
     End Sub
 
     Private Sub btn_Gerar_Arquivo_Click(sender As Object, e As EventArgs) Handles btn_Gerar_Arquivo.Click
+        Dim TbExterno As New ADODB.Recordset
+        Dim TbImportacao As New ADODB.Recordset
         Try
             ' An empty addition code stops the run before anything is read or written.
             If txt_Adicao.Text = "" Then
@@ -482,8 +484,6 @@ Public Class frm_Outras_Notas_Replicacao_Declaracao_Adicao
             '
             dtRowChanges = Ds_Pesquisa.Tables(0).GetChanges()
             '
-            Dim TbExterno As New ADODB.Recordset
-            Dim TbImportacao As New ADODB.Recordset
             Dim Varredura As String = ""
             Dim Seq As Integer = 1
             '
@@ -579,7 +579,7 @@ Public Class frm_Outras_Notas_Replicacao_Declaracao_Adicao
                                     TbImportacao.Fields("DT_ATUALIZACAO").Value = Busca_DataHora_Servidor(4)
                                     TbImportacao.Update()
 
-                                    ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_EMITIDAS_ITENS SET CD_ADICAO = " & CLng(Me.txt_Adicao.Text) & " WHERE CD_NOTA = " & CLng(Me.ed_Nota.Text))
+                                    Executar_Consulta("UPDATE DBO.TBL_NOTAS_EMITIDAS_ITENS SET CD_ADICAO = " & CLng(Me.txt_Adicao.Text) & " WHERE CD_NOTA = " & CLng(Me.ed_Nota.Text) & " AND CD_ITEM = ?", CLng(dgv_Produtos_Sem_Adicao.Rows(i).Cells("CD_ITEM").Value))
 
                                 End If
 
@@ -603,6 +603,9 @@ Public Class frm_Outras_Notas_Replicacao_Declaracao_Adicao
 
         Catch ex As Exception
             Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            Fechar_Recordset(TbExterno)
+            Fechar_Recordset(TbImportacao)
         End Try
     End Sub
 
