@@ -115,10 +115,12 @@ Public Class frm_PDV_Conferencia_Entrega
             ds_Titulos_Entregue.Clear()
 
             If Not IsNumeric(txt_NrCupom.Text) Then
+                Loading_Fim(False)
                 Exit Sub
             End If
 
             If Not IsNumeric(txt_Impressora.Text) Then
+                Loading_Fim(False)
                 Exit Sub
             End If
 
@@ -842,6 +844,7 @@ Public Class frm_PDV_Conferencia_Entrega
 
                         For index As Long = 0 To dgv_Produtos.RowCount - 1 Step 1
                             If dgv_Produtos.Rows(index).Cells("CD_MATERIAL").Value = .Fields("CD_MATERIAL").Value Then
+                                If pnlConferenciaVisivel Then Continue For
                                 pnlConferenciaVisivel = True
                                 lbl_NrQuantidade.Text = 1
                                 '### validação para quantidade de produtos na coleta
@@ -874,7 +877,7 @@ Public Class frm_PDV_Conferencia_Entrega
                                 frm_Principal.st_Status.Text = "Aguarde... Atualizando Quantidade Diferença."
                                 Application.DoEvents()
 
-                                CnBanco.Execute("UPDATE DBO.TMP_PDV_ITENS_CONTROLE_ENTREGA SET NR_QUANTIDADE_DIFERENCA = NR_QUANTIDADE - " & Replace(CDbl(lbl_NrQuantidade.Text), ",", ".") & "  WHERE CD_MATERIAL = " & .Fields("CD_MATERIAL").Value & " AND CD_USUARIO = " & Codigo_Usuario)
+                                CnBanco.Execute("UPDATE DBO.TMP_PDV_ITENS_CONTROLE_ENTREGA SET NR_QUANTIDADE_DIFERENCA = NR_QUANTIDADE - NR_QUANTIDADE_COLETOR  WHERE CD_MATERIAL = " & .Fields("CD_MATERIAL").Value & " AND CD_USUARIO = " & Codigo_Usuario)
 
                             Else
 
@@ -952,13 +955,13 @@ Public Class frm_PDV_Conferencia_Entrega
 
     Private Sub Importar_Produtos_Coletor(Ds_Arquivo As String)
 
+        Dim sr As System.IO.StreamReader = Nothing
         Try
             X_Importou_Coletor = True
             listaInconsistencias.Clear()
             Dim cd_produto As String = ""
             Dim qtd_mercadoria As String = ""
 
-            Dim sr As System.IO.StreamReader
             sr = System.IO.File.OpenText(Ds_Arquivo)
             Dim strIn As String = sr.ReadLine
             Dim ce As New System.ComponentModel.CancelEventArgs
@@ -995,6 +998,8 @@ Public Class frm_PDV_Conferencia_Entrega
             X_Importou_Coletor = False
 
         Catch ex As Exception
+            If sr IsNot Nothing Then sr.Close()
+            X_Importou_Coletor = False
             Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 
         End Try
