@@ -47,8 +47,10 @@ Partial Public Class frm_PDV_Configuracoes
 
                         mySql = String.Empty
 
+                        Try
                         If rsPesquisa.RecordCount = 0 Then
                             Call Provider_Erro(frm_Principal.ErrorProvider, txt_Impressora, "Nenhum Registro com este Código", ErrorIconAlignment.MiddleLeft)
+                            lbl_Impressora.Text = ""
                             ' Cancelling keeps focus here until a matching code, an empty box or
                             ' non-numeric text is entered.
                             e.Cancel = True
@@ -57,8 +59,9 @@ Partial Public Class frm_PDV_Configuracoes
                             lbl_Impressora.Text = rsPesquisa.Fields("DS_IMPRESSORA").Value
                             Call Provider_Erro(frm_Principal.ErrorProvider, txt_Impressora, "", ErrorIconAlignment.MiddleLeft)
                         End If
-
-                        rsPesquisa.Close()
+                        Finally
+                        Fechar_Recordset(rsPesquisa)
+                        End Try
                         RecordsetLocal = Nothing
                         rsPesquisa = Nothing
 
@@ -152,6 +155,7 @@ Partial Public Class frm_PDV_Configuracoes
 
                         mySql = String.Empty
 
+                        Try
                         If rsPesquisa.RecordCount = 0 Then
                             Call Provider_Erro(frm_Principal.ErrorProvider, txt_Cliente, "Nenhum Registro com este Código", ErrorIconAlignment.MiddleLeft)
                             e.Cancel = True
@@ -160,8 +164,9 @@ Partial Public Class frm_PDV_Configuracoes
                             lbl_Cliente.Text = rsPesquisa.Fields("DS_ENTIDADE").Value
                             Call Provider_Erro(frm_Principal.ErrorProvider, txt_Cliente, "", ErrorIconAlignment.MiddleLeft)
                         End If
-
-                        rsPesquisa.Close()
+                        Finally
+                        Fechar_Recordset(rsPesquisa)
+                        End Try
                         RecordsetLocal = Nothing
                         rsPesquisa = Nothing
 
@@ -298,6 +303,7 @@ Partial Public Class frm_PDV_Configuracoes
 
                     mySql = String.Empty
 
+                    Try
                     If rsPesquisa.RecordCount = 0 Then
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_Frete, "Nenhum Registro com este Código", ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
@@ -305,8 +311,9 @@ Partial Public Class frm_PDV_Configuracoes
                         lbl_Frete.Text = rsPesquisa.Fields("DS_FRETE").Value
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_Frete, "", ErrorIconAlignment.MiddleLeft)
                     End If
-
-                    rsPesquisa.Close()
+                    Finally
+                    Fechar_Recordset(rsPesquisa)
+                    End Try
                     rsPesquisa = Nothing
 
                 Else
