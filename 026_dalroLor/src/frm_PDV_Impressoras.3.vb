@@ -273,15 +273,16 @@ Partial Public Class frm_PDV_Impressoras
 
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
-            ' A failure while re-enabling is ignored so that CancelUpdate and the error report
+            ' A failure while re-enabling is reported here so that CancelUpdate and the error report
             ' still run.
             Try
                 CnBanco.Execute("ALTER TABLE DBO.TBL_PDV_IMPRESSORAS ENABLE TRIGGER TRG_TBL_PDV_IMPRESSORAS_REGATUALIZAR")
-            Catch
+            Catch exTrigger As Exception
+                Procedures.Trata_Erros(exTrigger.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
             End Try
             ' Discards the pending AddNew or field changes, so the recordset is not left in edit
             ' mode for the next save.
-            TbStatus.CancelUpdate()
+            If TbStatus.State <> 0 Then TbStatus.CancelUpdate()
             Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
 
