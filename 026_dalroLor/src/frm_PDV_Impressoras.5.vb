@@ -531,7 +531,7 @@ Partial Public Class frm_PDV_Impressoras
         Try
             ' The comparison converts the text to a number. Only a positive amount clears the
             ' error icon; zero or a negative value leaves any earlier error on the field.
-            If txt_VlTitulo.Text > 0 Then
+            If IsNumeric(txt_VlTitulo.Text) AndAlso txt_VlTitulo.Text > 0 Then
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_VlTitulo, "", ErrorIconAlignment.MiddleLeft)
             End If
 
@@ -559,7 +559,7 @@ Partial Public Class frm_PDV_Impressoras
         Try
             ' As with the acquisition amount, only a positive value clears the icon; zero keeps
             ' whatever error was set before.
-            If txt_VlSolicitar_CPF.Text > 0 Then
+            If IsNumeric(txt_VlSolicitar_CPF.Text) AndAlso txt_VlSolicitar_CPF.Text > 0 Then
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_VlSolicitar_CPF, "", ErrorIconAlignment.MiddleLeft)
             End If
 
