@@ -63,6 +63,7 @@ Partial Public Class frm_PDV_Impressoras
                     Dim Rst As New ADODB.Recordset
                     With Rst
                         .ActiveConnection = CnBanco
+                        Try
                         ' CursorLocation 3 is a client-side cursor. It makes RecordCount return
                         ' the real row count, so the "= 0" test below works. With a server-side
                         ' cursor the count can come back as -1.
@@ -85,9 +86,11 @@ Partial Public Class frm_PDV_Impressoras
                             Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Marca, "", ErrorIconAlignment.MiddleLeft)
                         End If
                         ' The recordset is closed and released on both the found and not-found
-                        ' paths. An exception before this line skips the close.
-                        .Close()
+                        ' paths, and also when an exception is thrown.
+                        Finally
+                        Fechar_Recordset(Rst)
                         Rst = Nothing
+                        End Try
                     End With
                 Else
                     Me.lbl_Marca.Text = ""
