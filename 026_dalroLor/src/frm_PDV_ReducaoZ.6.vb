@@ -39,6 +39,7 @@ Partial Public Class frm_PDV_ReducaoZ
                     ' The result supplies the printer description plus the branch and company
                     ' codes and names, all filled in from this one query.
                     rsConsulta = "SELECT CD_IMPRESSORA, DS_IMPRESSORA, CD_FILIAL, CD_EMPRESA, DS_FILIAL, DS_EMPRESA FROM DBO.SEL_PDV_IMPRESSORAS WHERE CD_IMPRESSORA  = " & txt_Impressora.Text
+                    Try
                     Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, rs, rsConsulta)
                     rsConsulta = String.Empty
                     ' Only this path sets e.Cancel, which keeps focus in the box. An empty or
@@ -65,9 +66,11 @@ Partial Public Class frm_PDV_ReducaoZ
                         Provider_Erro(frm_Principal.ErrorProvider, ed_Empresa, "", ErrorIconAlignment.MiddleLeft)
                         Provider_Erro(frm_Principal.ErrorProvider, ed_Filial, "", ErrorIconAlignment.MiddleLeft)
                     End If
+                    Finally
                     ' The recordset is closed before the reference is dropped. This happens
                     ' whether or not a row was found.
-                    .Close()
+                    Fechar_Recordset(rs)
+                    End Try
                 End With
                 rs = Nothing
             Else
