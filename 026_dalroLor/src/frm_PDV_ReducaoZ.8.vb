@@ -175,6 +175,10 @@ Partial Public Class frm_PDV_ReducaoZ
 
             Trata_Erros(Exception.Message & vbCrLf & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 
+        Finally
+
+            Fechar_Recordset(Rst_Redução_Z)
+
         End Try
     End Sub
 
