@@ -607,7 +607,7 @@ Public Class frm_PDV_ReducaoZ_ISSQN
                 ' loop still walks the original item numbers while the UPDATEs change the table.
                 .CursorLocation = 3
 
-                SQL_Itens = "SELECT * FROM DBO.TBL_PDV_REDUCAO_Z_ALIQUOTAS_ISSQN WHERE (CD_LANCAMENTO = " & Val(ed_Reducao.Text) & ")"
+                SQL_Itens = "SELECT * FROM DBO.TBL_PDV_REDUCAO_Z_ALIQUOTAS_ISSQN WHERE (CD_LANCAMENTO = " & Val(ed_Reducao.Text) & ") ORDER BY CD_ITEM"
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, Recordset_Atualiza, SQL_Itens)
 
                 SQL_Itens = String.Empty
@@ -619,8 +619,8 @@ Public Class frm_PDV_ReducaoZ_ISSQN
                     Do While Not .EOF
                         ' Each row's CD_ITEM is rewritten to its position among the rows already
                         ' read. After deleting item 2 from items 1, 2, 3, the remaining items 1
-                        ' and 3 become 1 and 2. The query has no ORDER BY, so positions follow the
-                        ' order the rows come back in.
+                        ' and 3 become 1 and 2. The query orders by CD_ITEM, so positions follow
+                        ' the current item order.
                         ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_PDV_REDUCAO_Z_ALIQUOTAS_ISSQN SET CD_ITEM = " & I & " WHERE (CD_LANCAMENTO = " & Val(ed_Reducao.Text) & ") AND (CD_ITEM = " & .Fields("CD_ITEM").Value & ")")
                         I = I + 1
                         .MoveNext()
@@ -740,6 +740,7 @@ Public Class frm_PDV_ReducaoZ_ISSQN
                 ' loaded and the rest of this setup is skipped.
                 Case "CHAMOU_CADASTRO"
                     If Codigo_Pesquisado > 0 Then
+                        Alinha_Header()
                         Localizar()
                         Exit Sub
                     End If
