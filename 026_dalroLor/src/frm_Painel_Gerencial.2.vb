@@ -1,4 +1,5 @@
 Imports System.Reflection.MethodBase
+Imports System.Text.RegularExpressions
 
 Imports Mivorio.Empresarial.Servico
 Imports Mivorio.Empresarial.Dominio.Entidades
@@ -32,7 +33,7 @@ Partial Public Class frm_Painel_Gerencial
                 Dim servico As New Mivorio.Empresarial.Servico.Empresa(GetConnectionString())
                 Dim empresa_ = servico.Buscar(Of Mivorio.Empresarial.Dominio.Entidades.Empresa)(CType(txt_Empresa.Text, Integer))
 
-                If Not IsDBNull(empresa_) Then
+                If empresa_ IsNot Nothing AndAlso Not IsDBNull(empresa_) Then
                     lbl_Empresa.Text = empresa_.dsEmpresa
                 Else
                     Provider_Erro(frm_Principal.ErrorProvider, txt_Empresa, "Nenhum Registro com este Código", ErrorIconAlignment.MiddleLeft)
@@ -100,7 +101,7 @@ Partial Public Class frm_Painel_Gerencial
                 ' txt_Empresa.
                 Dim empresafilial = servico.BuscarEmpresaFilial(Of Mivorio.Empresarial.Dominio.Entidades.EmpresaFilial)(Codigo_Empresa, CType(txt_Filial.Text, Integer))
 
-                If Not IsDBNull(empresafilial) Then
+                If empresafilial IsNot Nothing AndAlso Not IsDBNull(empresafilial) Then
                     lbl_Filial.Text = empresafilial.dsFilial
                 Else
                     Provider_Erro(frm_Principal.ErrorProvider, txt_Filial, "Nenhum Registro com este Código", ErrorIconAlignment.MiddleLeft)
@@ -223,6 +224,8 @@ Partial Public Class frm_Painel_Gerencial
 
         If txt_Empresa.Text = "" Then Provider_Erro(frm_Principal.ErrorProvider, txt_Empresa, "Informe Empresa.", ErrorIconAlignment.MiddleLeft)
         If txt_Filial.Text = "" Then Provider_Erro(frm_Principal.ErrorProvider, txt_Filial, "Informe Filial.", ErrorIconAlignment.MiddleLeft)
+        If txt_Empresa.Text <> "" AndAlso Not X_Codigos_Validos(txt_Empresa.Text) Then Provider_Erro(frm_Principal.ErrorProvider, txt_Empresa, "Código da Empresa inválido.", ErrorIconAlignment.MiddleLeft)
+        If txt_Filial.Text <> "" AndAlso Not X_Codigos_Validos(txt_Filial.Text) Then Provider_Erro(frm_Principal.ErrorProvider, txt_Filial, "Código da Filial inválido.", ErrorIconAlignment.MiddleLeft)
         If Not IsDate(txt_DtInicial.Text) Then Provider_Erro(frm_Principal.ErrorProvider, txt_DtInicial, "Informe a Data Inicial.", ErrorIconAlignment.MiddleLeft)
         If Not IsDate(txt_DtFinal.Text) Then Provider_Erro(frm_Principal.ErrorProvider, txt_DtFinal, "Informe a Data Final.", ErrorIconAlignment.MiddleLeft)
 
@@ -252,6 +255,10 @@ Partial Public Class frm_Painel_Gerencial
             If (caractere >= "0"c AndAlso caractere <= "9"c) OrElse caractere = ";"c OrElse caractere = ","c Then resultado &= caractere
         Next
         Return resultado
+    End Function
+
+    Private Function X_Codigos_Validos(texto As String) As Boolean
+        Return Regex.IsMatch(Somente_Codigos(texto), "^[0-9]+(;[0-9]+)*$")
     End Function
 
 
@@ -336,7 +343,7 @@ Partial Public Class frm_Painel_Gerencial
 
             ' These fragments each start with AND and qualify columns with NOTAS. They are passed
             ' separately to BuscarDevolucoes rather than reusing Filtro.
-            x_filtro_dev = String.Format(" AND (NOTAS.DT_EMISSAO BETWEEN CONVERT(DATETIME, '{0}', 102) AND CONVERT(DATETIME, '{1}', 102))", Format(CType(txt_DtInicial.Text, Date), "yyyy-MM-dd"), Format(CType(txt_DtFinal.Text, Date), "yyyy-MM-dd"))
+            x_filtro_dev = String.Format(" AND (NOTAS.DT_EMISSAO BETWEEN CONVERT(DATETIME, '{0}', 102) AND CONVERT(DATETIME, '{1}', 102))", Format(CType(txt_DtInicial.Text, Date), "yyyy-MM-dd"), Format(CType(txt_DtFinal.Text, Date), "yyyy-MM-dd 23:59:59.000"))
             x_filtro_empresa = String.Format(" AND (NOTAS.CD_EMPRESA = {0} )", Replace(Somente_Codigos(txt_Empresa.Text), ";", " OR NOTAS.CD_EMPRESA = "))
             x_filtro_fillial = String.Format(" AND (NOTAS.CD_FILIAL = {0} )", Replace(Somente_Codigos(txt_Filial.Text), ";", " OR NOTAS.CD_FILIAL = "))
 
