@@ -79,6 +79,7 @@ Partial Public Class frm_Painel_Gerencial
                 ' A client-side cursor is needed so RecordCount holds the real row count used for
                 ' the check and the progress text.
                 rs.CursorLocation = ADODB.CursorLocationEnum.adUseClient
+                Try
                 With rs
                     If .State = 1 Then .Close()
 
@@ -129,10 +130,10 @@ Partial Public Class frm_Painel_Gerencial
                             While Dt_Processamento < Dt_Pesquisa
 
                                 Dim Data_Final As Date = Dt_Processamento.AddMonths(1) 'Adicionado mais um mes na data atual
-                                ' Subtracting the start day from one month later gives the last
-                                ' day of the start month. Example: 2024-01-01 plus one month is
+                                ' The first day of the following month minus one day gives the
+                                ' last day of the start month. Example: 2024-01-01 gives
                                 ' 2024-02-01, minus 1 day is 2024-01-31.
-                                Data_Final = Data_Final.AddDays(Dt_Processamento.Day * -1)
+                                Data_Final = New Date(Dt_Processamento.Year, Dt_Processamento.Month, 1).AddMonths(1).AddDays(-1)
 
                                 'Alterando o status do status bar
                                 mensagem = "Gerando dados mensais. Produto:  " & .Fields("CD_MATERIAL").Value & " - " & Sc & "/" & Total_Registros
@@ -204,6 +205,9 @@ Partial Public Class frm_Painel_Gerencial
                     rs = Nothing
 
                 End With
+                Finally
+                    Fechar_Recordset(rs)
+                End Try
 
             End If
         Catch ex As Exception
