@@ -114,9 +114,9 @@ Partial Public Class frm_Painel_Gerencial
             dataGridView.Columns(0).Name = "Código"
             dataGridView.Columns(0).AutoSizeMode = DataGridViewAutoSizeColumnMode.DisplayedCells
             dataGridView.Columns(1).Name = "Convênio"
-            dataGridView.Columns(2).AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
+            dataGridView.Columns(1).AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
             dataGridView.Columns(2).Name = "Quantidade de Boletos"
-            dataGridView.Columns(1).AutoSizeMode = DataGridViewAutoSizeColumnMode.DisplayedCells
+            dataGridView.Columns(2).AutoSizeMode = DataGridViewAutoSizeColumnMode.DisplayedCells
             dataGridView.Columns(3).Name = "Valor Boletos"
             dataGridView.Columns(3).AutoSizeMode = DataGridViewAutoSizeColumnMode.DisplayedCells
         End If
@@ -318,7 +318,7 @@ Partial Public Class frm_Painel_Gerencial
             End If
 
         Catch ex As Exception
-            Rs_Dados.Close()
+            Fechar_Recordset(Rs_Dados)
             Rs_Dados = Nothing
             Procedures.Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
