@@ -317,7 +317,7 @@ Partial Public Class frm_Painel_Gerencial
             End With
 
         Catch ex As Exception
-            Rst.Close()
+            Fechar_Recordset(Rst)
             Rst = Nothing
             Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
