@@ -98,10 +98,14 @@ Partial Public Class frm_Pedidos
                         End If
 
                         ' Each product is stock-checked against the new order before its own
-                        ' insert. A False result leaves the method at once, so services, payments,
-                        ' commissions, the total recalculation and the success message are all
-                        ' skipped.
-                        If Not Validar_Estoque(.Fields("CD_MATERIAL").Value, Codigo_Pesquisado, strData_Validade) Then Exit Sub
+                        ' insert. A False result removes the new order's items and header and then
+                        ' leaves the method, so services, payments, commissions, the total
+                        ' recalculation and the success message are all skipped.
+                        If Not Validar_Estoque(.Fields("CD_MATERIAL").Value, Codigo_Pesquisado, strData_Validade) Then
+                            Executar_Consulta("DELETE FROM DBO.TBL_PEDIDOS_ITENS WHERE CD_PEDIDO = ?", CLng(Codigo_Pesquisado))
+                            Executar_Consulta("DELETE FROM DBO.TBL_PEDIDOS WHERE CD_PEDIDO = ?", CLng(Codigo_Pesquisado))
+                            Exit Sub
+                        End If
 
                         frm_Principal.st_Status.Text = "Aguarde... Copiando Registro - Produtos."
                         Application.DoEvents()
