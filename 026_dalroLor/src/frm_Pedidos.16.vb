@@ -108,6 +108,8 @@ Partial Public Class frm_Pedidos
                         & "Código do Lançamento do Orçamento: " & rst_Verifica.Fields!CD_ORCAMENTO.Value,
                        MsgBoxStyle.Exclamation, My.Application.Info.Title)
 
+                rst_Verifica.Close()
+
                 Exit Sub
 
             End If
