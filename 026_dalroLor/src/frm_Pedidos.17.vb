@@ -39,6 +39,9 @@ Partial Public Class frm_Pedidos
 
         End If
 
+        Dim X_Rs As ADODB.Recordset = Nothing
+        Dim X_Rs2 As ADODB.Recordset = Nothing
+
         Try
 
             Dim X_SubGrupo As String = ""
@@ -46,8 +49,6 @@ Partial Public Class frm_Pedidos
             Dim X_Valor_Unitario As String
             Dim X_Atualiza As Boolean
             Dim X_CdTabelaPreco As Long
-            Dim X_Rs As ADODB.Recordset
-            Dim X_Rs2 As ADODB.Recordset
             Dim X_sql As ADODB.Recordset
             Dim X_Tabela_Preco_Valores As String
             Dim X_Data As String = txt_DtEmissao.Text
@@ -100,6 +101,7 @@ Partial Public Class frm_Pedidos
 
                         X_Valor_Unitario = ""
 
+                        If X_Rs2.State = 1 Then X_Rs2.Close()
                         X_Rs2 = New ADODB.Recordset
                         X_Rs2.ActiveConnection = ConexaoBd.CnBanco
                         X_Rs2.CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -281,11 +283,16 @@ Partial Public Class frm_Pedidos
 
                 .Close()
 
+                If X_Rs2.State = 1 Then X_Rs2.Close()
+
                 X_Rs = Nothing
 
             End With
 
         Catch ex As Exception
+
+            Fechar_Recordset(X_Rs)
+            Fechar_Recordset(X_Rs2)
 
             Procedures.Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 
