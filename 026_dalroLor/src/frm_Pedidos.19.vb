@@ -308,21 +308,24 @@ Partial Public Class frm_Pedidos
                 End If
 
                 Procedures.Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Tb, Sql)
-                Sql = String.Empty
-                If Tb.RecordCount = 0 Then
-                    Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Carteira, "Nenhuma Carteira com este Código.", ErrorIconAlignment.MiddleLeft)
-                    ' Cancelling keeps focus in the field until an existing wallet code is
-                    ' entered.
-                    e.Cancel = True
-                Else
-                    lbl_Carteira.Text = Tb.Fields("DS_CARTEIRA").Value
-                    Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Carteira, "", ErrorIconAlignment.MiddleLeft)
+                Try
+                    Sql = String.Empty
+                    If Tb.RecordCount = 0 Then
+                        Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Carteira, "Nenhuma Carteira com este Código.", ErrorIconAlignment.MiddleLeft)
+                        ' Cancelling keeps focus in the field until an existing wallet code is
+                        ' entered.
+                        e.Cancel = True
+                    Else
+                        lbl_Carteira.Text = Tb.Fields("DS_CARTEIRA").Value
+                        Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Carteira, "", ErrorIconAlignment.MiddleLeft)
 
-                    ' The found description is replaced by the result of Get_Carteira_Autorizada
-                    ' for this customer.
-                    lbl_Carteira.Text = Get_Carteira_Autorizada(txt_Carteira, lbl_Carteira.Text, txt_Cliente.Text)
-                End If
-                Tb.Close()
+                        ' The found description is replaced by the result of Get_Carteira_Autorizada
+                        ' for this customer.
+                        lbl_Carteira.Text = Get_Carteira_Autorizada(txt_Carteira, lbl_Carteira.Text, txt_Cliente.Text)
+                    End If
+                Finally
+                    Fechar_Recordset(Tb)
+                End Try
                 Tb = Nothing
 
                 ' This runs for any numeric code, including one that was not found.
