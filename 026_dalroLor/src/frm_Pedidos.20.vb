@@ -26,6 +26,7 @@ Partial Public Class frm_Pedidos
             Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_FrPagto, "", ErrorIconAlignment.MiddleLeft)
             Dim parms As Mivorio.Empresarial.Entities.Faturamento.Parametros.RetornoValidacaoFormaPagamento = PreencherObjetoValidarFormaPagamento()
             _validacaoFormaPagamento = _lancamentoValidacoes.ValidarFormaPagamentoLancamento(parms)
+            Dim descricaoAnterior As String = lbl_FrPagto.Text
             lbl_FrPagto.Text = _validacaoFormaPagamento.FormaPagamento.Descricao
 
             Dim qtdItensPedido As Int32 = Funcoes.retornarValorConsulta(Of Int32)(String.Format("SELECT COUNT(*) FROM TBL_PEDIDOS_ITENS WHERE CD_PEDIDO = {0}", lbl_Cod.Text), 0, False)
@@ -41,6 +42,7 @@ Partial Public Class frm_Pedidos
 
                 If recalcularParcelas = False AndAlso IsNumeric(txt_Codigo.Text) Then
                     txt_FrPagto.Text = Variaveis.txt_DescCampo
+                    lbl_FrPagto.Text = descricaoAnterior
                 Else
                     recalcularParcelas = True
                 End If
