@@ -323,10 +323,11 @@ Partial Public Class frm_Pedidos
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Transportador, "Nenhum Transportador com este Código", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
                         txt_Transportador.Focus()
+                        .Close()
                         Exit Sub
                     Else
                         ' A zero or null X_ATIVO counts as inactive.
-                        If .Fields("X_ATIVO").Value = 0 OrElse IsDBNull(.Fields("X_ATIVO").Value) Then
+                        If IsDBNull(.Fields("X_ATIVO").Value) OrElse .Fields("X_ATIVO").Value = 0 Then
                             Provider_Erro(frm_Principal.ErrorProvider, txt_Transportador, "Transportador não está ativo", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                             lbl_Transportador.Text = ""
                             e.Cancel = True
