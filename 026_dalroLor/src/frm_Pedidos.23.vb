@@ -65,6 +65,7 @@ Partial Public Class frm_Pedidos
                         ' Cancelling the Validating event keeps focus in the field until a valid
                         ' code is typed or the field is left non-numeric.
                         e.Cancel = True
+                        .Close()
                         Exit Sub
                     Else
 
@@ -78,6 +79,7 @@ Partial Public Class frm_Pedidos
 
                             txt_Transportador_Redespacho.Focus()
                             e.Cancel = True
+                            .Close()
                             Exit Sub
                         Else
                             lbl_Transportador_Redespacho.Text = .Fields("DS_ENTIDADE").Value
