@@ -69,7 +69,7 @@ Partial Public Class frm_Pedidos
 
             ' The percentage is taken of the chosen base, e.g. amount 50 on a base of 400 gives
             ' 12.5.
-            txt_PrDesconto.Text = (CType(txt_VlDesconto.Text, Double) / Vl_Desc) * 100
+            txt_PrDesconto.Text = If(Vl_Desc = 0, 0, (CType(txt_VlDesconto.Text, Double) / Vl_Desc) * 100)
             ' A directly entered amount replaces any cascade result, so the cascade label is
             ' cleared. The stored text becomes the derived percentage only when the amount is
             ' positive.
@@ -267,8 +267,8 @@ Partial Public Class frm_Pedidos
                     System.Windows.Forms.Application.DoEvents()
                     ' A zero or negative quote would zero or invert every item value, so it is
                     ' refused.
-                    If CType(.Fields("VL_COTACAO").Value, Double) <= 0 Then MsgBox("Valor da Última Cotação é Menor ou Igual a Zero!" & vbCrLf & "Atualização não pode ser Realizada", MsgBoxStyle.Exclamation, My.Application.Info.Title) : Exit Sub
-                    If MsgBox("Confirma Atualizar o Valor da Cotação do Pedido?" & vbCrLf & "Data Última Cotação: " & Format(CDate(.Fields("DT_COTACAO").Value), "dd/MM/yyyy") & vbCrLf & "Valor Última Cotação: " & Format(CType(.Fields("VL_COTACAO").Value, Double), "#,####0.0000"), MsgBoxStyle.YesNo + MsgBoxStyle.Question, My.Application.Info.Title) = MsgBoxResult.No Then Exit Sub
+                    If CType(.Fields("VL_COTACAO").Value, Double) <= 0 Then MsgBox("Valor da Última Cotação é Menor ou Igual a Zero!" & vbCrLf & "Atualização não pode ser Realizada", MsgBoxStyle.Exclamation, My.Application.Info.Title) : .Close() : frm_Principal.st_Status.Text = "Pronto." : Exit Sub
+                    If MsgBox("Confirma Atualizar o Valor da Cotação do Pedido?" & vbCrLf & "Data Última Cotação: " & Format(CDate(.Fields("DT_COTACAO").Value), "dd/MM/yyyy") & vbCrLf & "Valor Última Cotação: " & Format(CType(.Fields("VL_COTACAO").Value, Double), "#,####0.0000"), MsgBoxStyle.YesNo + MsgBoxStyle.Question, My.Application.Info.Title) = MsgBoxResult.No Then .Close() : frm_Principal.st_Status.Text = "Pronto." : Exit Sub
                     ' The quote is kept as text here because the same recordset is closed and
                     ' reopened below for the items, and the quote row is gone after that.
                     Vl_Cotacao = .Fields("VL_COTACAO").Value
