@@ -99,6 +99,7 @@ Partial Public Class frm_Pedidos
 
 							SQL = $"SELECT * FROM TBL_MATERIAIS WHERE CD_MATERIAL = {cdMaterial}"
 							Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rstItensPedido, SQL)
+							Fechar_Recordset(rstItensPedido)
 						End With
 
 						If ValidarProdutoControleArmamento(Rc_Item.Fields("CD_MATERIAL").Value) = True Then
@@ -108,6 +109,7 @@ Partial Public Class frm_Pedidos
 							If RetornarNumeroSerie(Rc_Item.Fields("CD_PEDIDO").Value, Rc_Item.Fields("CD_MATERIAL").Value, Rc_Item.Fields("CD_ITEM").Value).Count = 0 Then
 								MsgBox($"Para o produto {Rc_Item.Fields("CD_MATERIAL").Value}, é obrigatório o preenchimento total dos números de série. " & vbNewLine &
 									   "Acesse o detalhamento do Item para informar o número de série!", vbExclamation, My.Application.Info.Title)
+								.Close()
 								Loading_Fim(False)
 								Exit Sub
 							End If
@@ -116,6 +118,7 @@ Partial Public Class frm_Pedidos
 						Rc_Item.MoveNext()
 					Loop
 				End If
+				.Close()
 			End With
 
 			' ATUALIZAR CAMPOS TOTAIS NF CABECALHO
@@ -552,7 +555,7 @@ Partial Public Class frm_Pedidos
 			If tipoNf = 1 Then
 				cdNota = retornarValorConsulta(Of Integer)($"SELECT CD_NOTA FROM TBL_NOTAS_EMITIDAS WHERE CD_PEDIDO = {lbl_Cod.Text}", 0, False)
 
-				If IsNumeric(cdNota) Then
+				If cdNota <> 0 Then
 
 					frm_Nome = "CHAMOU_CADASTRO"
 					frm_Chamou = Me.Name
@@ -566,8 +569,8 @@ Partial Public Class frm_Pedidos
 
 				If Not IsNumeric(cdLancamento) Then
 					' When no invoice has this order as CD_PEDIDO, the search widens to invoices
-					' whose CD_PEDIDOS_IMPORTADOS text contains the order code.
-					cdLancamento = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Name, "CD_LANCAMENTO", "TBL_NOTAS_FATURAMENTO", $"(CD_PEDIDO = {lbl_Cod.Text}) Or (';' + CD_PEDIDOS_IMPORTADOS + ';' Like '%{Trim(lbl_Cod.Text)}%' )", "", "")
+					' whose CD_PEDIDOS_IMPORTADOS text holds the order code as a whole number.
+					cdLancamento = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Name, "CD_LANCAMENTO", "TBL_NOTAS_FATURAMENTO", $"(CD_PEDIDO = {lbl_Cod.Text}) Or (';' + CD_PEDIDOS_IMPORTADOS + ';' Like '%[^0-9]{Trim(lbl_Cod.Text)}[^0-9]%' )", "", "")
 				End If
 
 				If IsNumeric(cdLancamento) Then
