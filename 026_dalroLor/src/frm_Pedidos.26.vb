@@ -16,7 +16,7 @@ Partial Public Class frm_Pedidos
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
-                cmd_Exec = String.Format("Select ISNULL(NR_DOCUMENTO, 0) As NR_DOCUMENTO, DT_EMISSAO, CD_PEDIDO, CD_PEDIDOS_IMPORTADOS FROM DBO.TBL_NOTAS_FATURAMENTO WHERE (CD_PEDIDO = {0} Or (';' + CD_PEDIDOS_IMPORTADOS + ';' Like '%{1}%'))", lbl_Cod.Text, Trim(lbl_Cod.Text))
+                cmd_Exec = String.Format("Select ISNULL(NR_DOCUMENTO, 0) As NR_DOCUMENTO, DT_EMISSAO, CD_PEDIDO, CD_PEDIDOS_IMPORTADOS FROM DBO.TBL_NOTAS_FATURAMENTO WHERE (CD_PEDIDO = {0} Or (';' + CD_PEDIDOS_IMPORTADOS + ';' Like '%[^0-9]{1}[^0-9]%'))", lbl_Cod.Text, Trim(lbl_Cod.Text))
                 Do
                     Try
                         .Open(cmd_Exec, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockReadOnly)
