@@ -100,8 +100,8 @@ Partial Public Class frm_Pedidos
                         If TbPermissoes.Fields("X_INCLUIR").Value = True Then
                             Call Habilita_Campo(1, Me)
                             btn_Salvar.Enabled = True
-                            ' Delete is offered in new mode whenever the user may include.
-                            btn_Excluir.Enabled = True
+                            ' Delete is offered in new mode whenever the user may include and delete.
+                            btn_Excluir.Enabled = CBool(TbPermissoes.Fields("X_EXCLUIR").Value = True)
                         Else
                             Call Habilita_Campo(2, Me)
                             btn_Salvar.Enabled = False
