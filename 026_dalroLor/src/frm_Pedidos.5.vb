@@ -303,7 +303,7 @@ Partial Class frm_Pedidos
     Private Function ObterObservacaoGradeTributariaPorEstado(codigoPedido As String) As String
         Dim repMater = New MaterialRepositorio(CType(RepositorioBaseEmpresarial.ObterInstancia, IRepositorioBase))
         Dim ObservacaoCfop = repMater.ObterObservacaoGradeTributaria(CInt(codigoPedido))
-        If Not String.IsNullOrEmpty(ObservacaoCfop) Then
+        If Not String.IsNullOrWhiteSpace(ObservacaoCfop) Then
             ' Only one trailing comma is removed. The text is trimmed only when it ended in a
             ' comma.
             If ObservacaoCfop.Trim.Substring(ObservacaoCfop.Trim.Length - 1, 1) = "," Then
