@@ -101,10 +101,10 @@ Partial Public Class frm_Pedidos
     End Function
 
     Public Function BuscarNaturezaGradeDocumento(naturezaOriginal As Integer, gradeMaterial As Integer)
-        Dim X_Grade_Tributaria As Boolean = Funcoes.retornarValorConsulta(Of Boolean)($"SELECT X_VALIDAR_GRADE_TRIBUTARIA FROM TBL_TIPO_PEDIDO WHERE CD_TIPO_PEDIDO = {txt_Tipo_Pedido.Text}", False, False)
-        Dim codigoTipoDocumento As Integer = Funcoes.retornarValorConsulta(Of Integer)($"SELECT CD_TIPO_DOCUMENTO FROM TBL_TIPO_PEDIDO WHERE CD_TIPO_PEDIDO = {txt_Tipo_Pedido.Text}", 0, False)
-        Dim codigoEstado As Integer = Funcoes.retornarValorConsulta(Of Integer)($"SELECT ENDER.CD_ESTADO FROM TBL_ENTIDADES E INNER JOIN TBL_ENDERECO_CIDADES ENDER ON E.CD_CIDADE = ENDER.CD_CIDADE WHERE E.CD_ENTIDADE = {txt_Cliente.Text}", 0, False)
-        Dim codigoClassificacao As Integer = Funcoes.retornarValorConsulta(Of Integer)($"SELECT CD_CLASSIFICACAO FROM TBL_ENTIDADES WHERE CD_ENTIDADE = {txt_Cliente.Text}", 0, False)
+        Dim X_Grade_Tributaria As Boolean = Funcoes.retornarValorConsulta(Of Boolean)($"SELECT X_VALIDAR_GRADE_TRIBUTARIA FROM TBL_TIPO_PEDIDO WHERE CD_TIPO_PEDIDO = {CLng(Val(txt_Tipo_Pedido.Text))}", False, False)
+        Dim codigoTipoDocumento As Integer = Funcoes.retornarValorConsulta(Of Integer)($"SELECT CD_TIPO_DOCUMENTO FROM TBL_TIPO_PEDIDO WHERE CD_TIPO_PEDIDO = {CLng(Val(txt_Tipo_Pedido.Text))}", 0, False)
+        Dim codigoEstado As Integer = Funcoes.retornarValorConsulta(Of Integer)($"SELECT ENDER.CD_ESTADO FROM TBL_ENTIDADES E INNER JOIN TBL_ENDERECO_CIDADES ENDER ON E.CD_CIDADE = ENDER.CD_CIDADE WHERE E.CD_ENTIDADE = {CLng(Val(txt_Cliente.Text))}", 0, False)
+        Dim codigoClassificacao As Integer = Funcoes.retornarValorConsulta(Of Integer)($"SELECT CD_CLASSIFICACAO FROM TBL_ENTIDADES WHERE CD_ENTIDADE = {CLng(Val(txt_Cliente.Text))}", 0, False)
         Dim X_Controlar_Grade As Boolean = Funcoes.retornarValorConsulta(Of Boolean)($"SELECT X_GRADE_TRIBUTARIA FROM TBL_ENTIDADES_CLASSIFICACAO WHERE CD_CLASSIFICACAO = {codigoClassificacao}", False, False)
         Dim codigoNatureza As Integer = naturezaOriginal
 
