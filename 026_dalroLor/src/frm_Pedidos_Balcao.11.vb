@@ -141,6 +141,8 @@ Partial Public Class frm_Pedidos_Balcao
                             SQL = String.Empty
                             If .RecordCount > 0 Then
                                 lbl_Vendedor.Text = .Fields("DS_ENTIDADE").Value
+                            Else
+                                lbl_Vendedor.Text = ""
                             End If
                             .Close()
                         End With
