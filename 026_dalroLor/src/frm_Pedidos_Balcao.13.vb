@@ -84,8 +84,8 @@ Partial Public Class frm_Pedidos_Balcao
 
             ds_Configuracao = Get_Configuracoes_Orcamentos()
 
-            If ds_Configuracao.Tables.Count > 0 Then
-                ' Only the first row of the first table is read. With no tables the value stays
+            If ds_Configuracao.Tables.Count > 0 AndAlso ds_Configuracao.Tables(0).Rows.Count > 0 Then
+                ' Only the first row of the first table is read. With no tables or rows the value stays
                 ' "0", which is numeric, so the header gets 0 rather than NULL. NULL is written
                 ' only when the stored value is not numeric.
                 CdStatusSituacao = ds_Configuracao.Tables(0).Rows(0).Item("CD_STATUS_SITUACAO").ToString
@@ -113,6 +113,7 @@ Partial Public Class frm_Pedidos_Balcao
                     MsgBox("Atenção Orçamento-Dav já gerado com esse pedido!" & vbNewLine &
                            "Código do Lançamento do Orçamento: " & .Fields("CD_ORCAMENTO").Value,
                            MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                    .Close()
                     Exit Sub
                 Else
                     .Close()
