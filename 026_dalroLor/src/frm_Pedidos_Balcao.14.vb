@@ -127,8 +127,11 @@ Partial Public Class frm_Pedidos_Balcao
                             .MoveNext()
                         Loop
                     Else
+                        .Close()
+                        Rst_ItensPedidos = Nothing
                         Transacao_Cancelar(Me)
                         Loading_Fim(False)
+                        MsgBox("Atenção! Pedido sem Itens para Gerar Ordem de Produção.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                         Exit Sub
                     End If
 
@@ -271,7 +274,7 @@ Partial Public Class frm_Pedidos_Balcao
                                 System.Windows.Forms.Application.DoEvents()
 
                                 ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_ORDEM_PRODUCAO_PRODUTO_PRODUZIDO SET VL_TOTAL_CUSTO_CONSUMO = " & Replace(CDbl(Rst_Produto_Produzido_Custo.Fields("VL_CUSTO_TOTAL_QUANTIDADE_APONTADA").Value), ",", ".") &
-                                                                                                                                        ", VL_UNITARIO_CUSTO_CONSUMO = " & Replace(CDbl(Rst_Produto_Produzido_Custo.Fields("VL_CUSTO_TOTAL_QUANTIDADE_APONTADA").Value) / CDbl(Rst_Produto_Produzido_Custo.Fields("NR_QUANTIDADE_APONTADA").Value), ",", ".") &
+                                                                                                                                        ", VL_UNITARIO_CUSTO_CONSUMO = " & Replace(If(CDbl(Rst_Produto_Produzido_Custo.Fields("NR_QUANTIDADE_APONTADA").Value) <> 0, CDbl(Rst_Produto_Produzido_Custo.Fields("VL_CUSTO_TOTAL_QUANTIDADE_APONTADA").Value) / CDbl(Rst_Produto_Produzido_Custo.Fields("NR_QUANTIDADE_APONTADA").Value), 0.0), ",", ".") &
                                                                                                                                         " WHERE CD_ENTRADA = " & strRetId &
                                                                                                                                         " AND CD_ITEM = " & Rst_Produto_Produzido_Custo.Fields("CD_ITEM_PRODUZIDO").Value)
 
