@@ -19,10 +19,11 @@ Partial Public Class frm_Pedidos_Balcao
 
                 'verifica se cliente tem condicao de desconto menor ou igual desconto especial
                 If CDbl(lbl_Desconto_especial.Text) > 0 And CDbl(txt_PrDesconto.Text) <= CDbl(lbl_Desconto_especial.Text) Then
-                    ' Leaves through the special-condition bypass without touching the
-                    ' ErrorProvider, so an icon set by an earlier call stays on txt_PrDesconto.
+                    ' Leaves through the special-condition bypass after clearing any icon an
+                    ' earlier call set on txt_PrDesconto.
                     ' The And evaluates both sides, so txt_PrDesconto is converted even when the
                     ' special discount is zero.
+                    Call Provider_Erro(frm_Principal.ErrorProvider, txt_PrDesconto, "", ErrorIconAlignment.MiddleLeft)
                     Exit Sub
                 End If
 
