@@ -197,6 +197,7 @@ Partial Public Class frm_Pedidos_Balcao
                     Do While Not .EOF
                         x_Unitario = ""
 
+                        Fechar_Recordset(X_Recordset_Tabela)
                         X_Recordset_Tabela = New ADODB.Recordset
                         With X_Recordset_Tabela
                             .ActiveConnection = CnBanco
@@ -340,6 +341,7 @@ Partial Public Class frm_Pedidos_Balcao
                     If X_Cd_Tabela = True Then
                         MsgBox("Os Valores de Venda Foram Atualizados de Acordo com as Configurações Venda!" & vbNewLine & "[Tabela de Preço/Promoção].", MsgBoxStyle.Information, My.Application.Info.Title)
                     End If
+                    Fechar_Recordset(X_Recordset_Tabela)
                     X_Recordset_Pro.Close()
                     X_Recordset_Pro = Nothing
                 End If
