@@ -193,6 +193,7 @@ Partial Public Class frm_Pedidos_Balcao
     End Sub
 
     Private Sub Atualiza_Vendedor_Item()
+        Dim RsDescPag As New ADODB.Recordset
         Try
             If IsNumeric(lbl_Cod.Text) = False Then Exit Sub
 
@@ -202,7 +203,6 @@ Partial Public Class frm_Pedidos_Balcao
             frm_Principal.st_Status.Text = "Aguarde... Buscando Vendedor dos Produtos."
             Application.DoEvents()
 
-            Dim RsDescPag As New ADODB.Recordset
             Dim Sql As String = ""
 
             'Carregar os itens ao grid.
@@ -243,6 +243,8 @@ Partial Public Class frm_Pedidos_Balcao
 
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+        Finally
+            Fechar_Recordset(RsDescPag)
         End Try
     End Sub
 
