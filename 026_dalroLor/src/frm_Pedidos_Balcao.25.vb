@@ -389,12 +389,14 @@ Partial Public Class frm_Pedidos_Balcao
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Transportador, "Nenhum Transportador com este Código", ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
                         txt_Transportador.Focus()
+                        .Close()
                         Exit Sub
                     Else
                         If !X_ATIVO.Value = False Then
                             Provider_Erro(frm_Principal.ErrorProvider, txt_Transportador, "Transportador não está ativo", ErrorIconAlignment.MiddleLeft)
                             txt_Transportador.Focus()
                             e.Cancel = True
+                            .Close()
                             Exit Sub
                         Else
                             lbl_Transportador.Text = !DS_ENTIDADE.Value
