@@ -334,6 +334,8 @@ Partial Public Class frm_Pedidos_Balcao
 
     Private Sub Get_Tabela_Preco()
 
+        Dim RsRecordSet As New Recordset
+
         Try
 
             If Not IsNumeric(txt_Produto.Text) Then Exit Sub
@@ -343,8 +345,6 @@ Partial Public Class frm_Pedidos_Balcao
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela de Preço do Cliente."
 
             Application.DoEvents()
-
-            Dim RsRecordSet As New Recordset
 
             Dim Sql As String = ""
 
@@ -457,6 +457,10 @@ Partial Public Class frm_Pedidos_Balcao
 
                             End If
 
+                        Else
+
+                            X_Encontrou = False
+
                         End If
 
                         If Not X_Encontrou Then
@@ -466,7 +470,7 @@ Partial Public Class frm_Pedidos_Balcao
 
                             Application.DoEvents()
 
-                            .Close()
+                            Fechar_Recordset(RsRecordSet)
 
                             Sql = "SELECT CD_MOEDA, VL_UNITARIO, VL_MINIMO, PR_COMISSAO, PR_DESCONTO FROM DBO.SEL_TABELA_PRECOS_ITENS WHERE " & _
                                   "CD_TABELA_PRECO = " & X_Tabela_Preco & " AND " & _
@@ -519,6 +523,8 @@ Partial Public Class frm_Pedidos_Balcao
             frm_Principal.st_Status.Text = "Pronto."
 
         Catch ex As Exception
+
+            Fechar_Recordset(RsRecordSet)
 
             Call Procedures.Trata_Erros(ex.Message & vbCrLf & _
                                         "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, _
