@@ -66,7 +66,7 @@ Partial Public Class frm_Pedidos_Balcao
         campos.Add("NR_IND_PRES                   ", numeroIndicadorPresenca)
         campos.Add("NR_ITEM_ENDERECO_ENTREGA_NF   ", _codigoItemEnderecoEntrega)
         campos.Add("NR_DESTINO_OPERACAO           ", BuscarDestinoOperacao().GetHashCode())
-        campos.Add("DS_OBS                        ", FormatarTexto(UtilitarioTexto.RemoverAcentos(String.Concat(txt_OBS.Text, " Pedido Balcão Nr ", lbl_Cod.Text))))
+        campos.Add("DS_OBS                        ", FormatarTexto(UtilitarioTexto.RemoverAcentos(String.Concat(observacao, " Pedido Balcão Nr ", lbl_Cod.Text))))
         AdicionarCamposComunsReformaTributariaCabecalhoNota(campos)
 
         Return GerarScriptSqlInserirDados("DBO.TBL_NOTAS_FATURAMENTO", campos)
@@ -187,11 +187,11 @@ Partial Public Class frm_Pedidos_Balcao
 
     Private Function BuscarDestinoOperacao() As TipoDestinoMovimentacao
 
-        Dim ufVendedor As String = BuscarUf(txt_Vendedor.Text)
+        Dim ufEmpresa As String = frm_Principal.st_UF.Text
         Dim ufCliente As String = BuscarUf(txt_Cliente.Text)
         Dim destinoOperacao As TipoDestinoMovimentacao
 
-        If ufVendedor = ufCliente Then
+        If ufEmpresa = ufCliente Then
             destinoOperacao = TipoDestinoMovimentacao.Interna
         Else
             destinoOperacao = TipoDestinoMovimentacao.Interestadual
