@@ -143,16 +143,19 @@ Partial Public Class frm_Pedidos_Balcao
                 rs.CursorLocation = CLng(3)
                 Dim Sql As String
                 Sql = "SELECT DS_TIPO_EMBALAGEM FROM DBO.SEL_TIPO_EMBALAGEM WHERE CD_TIPO_EMBALAGEM = " & Me.txt_Tipo_Embalagem.Text
-                Procedures.Abrir_RecordSet(MethodBase.GetCurrentMethod.Name, Me.Name, 0, rs, Sql)
-                Sql = String.Empty
-                If rs.RecordCount = 0 Then
-                    Procedures.Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Tipo_Embalagem, "Nenhum Registro Encontrado com este Código.", ErrorIconAlignment.MiddleLeft)
-                    e.Cancel = True
-                Else
-                    Me.lbl_Tipo_Embalagem.Text = rs.Fields("DS_TIPO_EMBALAGEM").Value
-                    Procedures.Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Tipo_Embalagem, "", ErrorIconAlignment.MiddleLeft)
-                End If
-                rs.Close()
+                Try
+                    Procedures.Abrir_RecordSet(MethodBase.GetCurrentMethod.Name, Me.Name, 0, rs, Sql)
+                    Sql = String.Empty
+                    If rs.RecordCount = 0 Then
+                        Procedures.Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Tipo_Embalagem, "Nenhum Registro Encontrado com este Código.", ErrorIconAlignment.MiddleLeft)
+                        e.Cancel = True
+                    Else
+                        Me.lbl_Tipo_Embalagem.Text = rs.Fields("DS_TIPO_EMBALAGEM").Value
+                        Procedures.Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Tipo_Embalagem, "", ErrorIconAlignment.MiddleLeft)
+                    End If
+                Finally
+                    Fechar_Recordset(rs)
+                End Try
                 rs = Nothing
 
             Else
@@ -522,16 +525,19 @@ Partial Public Class frm_Pedidos_Balcao
                 rs.CursorLocation = CLng(3)
                 Dim Sql As String
                 Sql = "SELECT DS_ENTIDADE FROM DBO.TBL_ENTIDADES WHERE CD_ENTIDADE = " & txt_Vendedor_Indicador_Venda.Text
-                Procedures.Abrir_RecordSet(MethodBase.GetCurrentMethod.Name, Me.Name, 0, rs, Sql)
-                Sql = String.Empty
-                If rs.RecordCount = 0 Then
-                    Procedures.Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Vendedor_Indicador_Venda, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
-                    e.Cancel = True
-                Else
-                    Me.lbl_Vendedor_Indicador_Venda.Text = rs.Fields("DS_ENTIDADE").Value
-                    Procedures.Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Vendedor_Indicador_Venda, "", ErrorIconAlignment.MiddleLeft)
-                End If
-                rs.Close()
+                Try
+                    Procedures.Abrir_RecordSet(MethodBase.GetCurrentMethod.Name, Me.Name, 0, rs, Sql)
+                    Sql = String.Empty
+                    If rs.RecordCount = 0 Then
+                        Procedures.Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Vendedor_Indicador_Venda, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
+                        e.Cancel = True
+                    Else
+                        Me.lbl_Vendedor_Indicador_Venda.Text = rs.Fields("DS_ENTIDADE").Value
+                        Procedures.Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Vendedor_Indicador_Venda, "", ErrorIconAlignment.MiddleLeft)
+                    End If
+                Finally
+                    Fechar_Recordset(rs)
+                End Try
                 rs = Nothing
 
             Else
