@@ -284,6 +284,7 @@ Partial Public Class frm_Pedidos_Balcao
                     ' Cod_CME is refreshed on every accepted warehouse, before the stock check
                     ' that takes it as its first argument.
                     Cod_CME = Busca_Natureza()
+                    Rst.Close()
 
                     ' Stock is checked only when a numeric product is present and X_Valida_Estoque
                     ' is on.
@@ -299,7 +300,7 @@ Partial Public Class frm_Pedidos_Balcao
                     End If
                 End If
 
-                Rst.Close()
+                Fechar_Recordset(Rst)
                 Rst = Nothing
 
             Else
