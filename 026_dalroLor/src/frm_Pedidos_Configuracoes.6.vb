@@ -28,7 +28,7 @@ Partial Public Class frm_Pedidos_Configuracoes
         If TypeOf statusPedido Is Integer Then
 
             ' Entrada é um inteiro
-            indexStatusPedido = Array.IndexOf(TextosStatusPedido, map.FirstOrDefault(Function(x) x.Value = Convert.ToInt32(statusPedido)).Key)
+            indexStatusPedido = Math.Max(0, Array.IndexOf(TextosStatusPedido, map.FirstOrDefault(Function(x) x.Value = Convert.ToInt32(statusPedido)).Key))
 
         ElseIf TypeOf statusPedido Is String AndAlso map.ContainsKey(statusPedido) Then
 
