@@ -23,7 +23,7 @@ Partial Public Class frm_Pedidos_Configuracoes
             ' DoEvents lets the status bar repaint before the query blocks the UI thread.
             ' Otherwise the message would not appear until the load finished.
             Application.DoEvents()
-            ' This is paired with Loading_Fim(False) on the empty-result exit below.
+            ' This is paired with the Loading_Fim(False) calls below.
             Loading_Inicia(False)
 
             With TbConfiguracao_Pedidos
@@ -201,6 +201,7 @@ Partial Public Class frm_Pedidos_Configuracoes
                 Variaveis.txt_DescCampo = Me.ActiveControl.Text
             End If
 
+            Call Loading_Fim(False)
             Controla_Botoes(4)
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
