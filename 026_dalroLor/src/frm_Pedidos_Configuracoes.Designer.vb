@@ -1892,6 +1892,7 @@ Partial Class frm_Pedidos_Configuracoes
         Me.Panel3.Name = "Panel3"
         Me.Panel3.Size = New System.Drawing.Size(1060, 24)
         Me.Panel3.TabIndex = 1044
+        Me.Panel3.Visible = False
         '
         'Panel5
         '
@@ -2259,6 +2260,7 @@ Partial Class frm_Pedidos_Configuracoes
         Me.Panel4.Name = "Panel4"
         Me.Panel4.Size = New System.Drawing.Size(1060, 24)
         Me.Panel4.TabIndex = 1041
+        Me.Panel4.Visible = False
         '
         'TextBox2
         '
