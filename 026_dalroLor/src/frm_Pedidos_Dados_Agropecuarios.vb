@@ -634,7 +634,7 @@ Public Class frm_Pedidos_Dados_Agropecuarios
                 Exit Sub
             End If
 
-            If dvgDefensivos.Rows.Count >= 20 Then
+            If _idDefensivoEdicao = 0 AndAlso dvgDefensivos.Rows.Count >= 20 Then
                 MsgBox("Limite Máximo de 20 Defensivos Agrícolas por Pedido Atingido.",
                        vbExclamation,
                        My.Application.Info.Title)
@@ -669,7 +669,7 @@ Public Class frm_Pedidos_Dados_Agropecuarios
                 comando.AppendLine($"WHERE CD_ID = {_idDefensivoEdicao}")
             Else
                 insertData.Add("CD_LANCAMENTO_PEDIDO", txtLancamento.Text)
-                insertData.Add("NR_RECEITUARIO", txtReceituario.Text)
+                insertData.Add("NR_RECEITUARIO", $"'{txtReceituario.Text}'")
                 insertData.Add("CD_RESPONSAVEL_TECNICO", txtResponsavelTecnico.Text)
                 insertData.Add("DT_CADASTRO", "GETDATE()")
                 insertData.Add("CD_USUARIO", Variaveis.Codigo_Usuario)
