@@ -271,7 +271,7 @@ Public Class frm_Pedidos_Desconto_Cascata
             Dim Vl_Maximo_Autorizado_Desconto As Decimal = Forma_Pagto.ValorMaximoDescontoPeloPercentual(Vl_Total_Produtos)
             Dim Vl_Desconto As Decimal = Math.Round(Vl_Total_Produtos - Math.Round(CDbl(Vl_Total), 2), 2)
 
-            If Forma_Pagto.Pr_Maximo_Desconto > 0 Then
+            If Forma_Pagto.Pr_Maximo_Desconto > 0 OrElse Forma_Pagto.Vl_Maximo_Desconto > 0 Then
                 If (Forma_Pagto.Pr_Maximo_Desconto > 0 OrElse Forma_Pagto.Vl_Maximo_Desconto > 0) Then
                     If Not Forma_Pagto.ValidarDesconto(Vl_Total_Produtos, CDbl(Vl_Total)) Then
                         If Forma_Pagto.Pr_Maximo_Desconto = 0 Then
