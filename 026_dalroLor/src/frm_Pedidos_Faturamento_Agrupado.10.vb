@@ -365,9 +365,9 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
                         '----------------------------------------------------------------
                         If CD_Status_NFE = "100" Then
 
-                            ' frm_Chamou is reassigned on every marked row. The value left by the
-                            ' last row decides whether the report runs as DANFE or pre-DANFE.
-                            frm_Chamou = Me.Name & "_Danfe"
+                            ' frm_Chamou is reassigned on every marked row. Once any marked row
+                            ' is not authorized, the report runs as pre-DANFE.
+                            If Nr_Danfe_Impressas = 0 Or frm_Chamou <> Me.Name & "_Pre_Danfe" Then frm_Chamou = Me.Name & "_Danfe"
 
                             ' The authorized XML is fetched only for status 100 notes.
                             Call Arquivo_XML_FTP(False, dgv_Nota.Rows(i).Cells("CD_CLIENTE_NOTA").Value, Nr_Chave_NFE, dgv_Nota.Rows(i).Cells("NR_DOCUMENTO").Value, Cod_Lancamento_NF)
@@ -432,7 +432,8 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
                                 'Define a Sql Que Será Executada No Relatório
                                 '----------------------------------------------------------------------------
                                 Ds_Formula_Relatorio = "{TMP_NFE_DANFE.CD_LANCAMENTO} = " & Cod_Lancamento_NF &
-                                                       " AND {TMP_NFE_DANFE.DS_ORIGEM_NF} = '" & dgv_Nota.Rows(i).Cells("DS_ORIGEM_NF").Value.ToString & "'"
+                                                       " AND {TMP_NFE_DANFE.DS_ORIGEM_NF} = '" & dgv_Nota.Rows(i).Cells("DS_ORIGEM_NF").Value.ToString & "'" &
+                                                       " AND {TMP_NFE_DANFE.CD_USUARIO} = " & Codigo_Usuario
 
                                 Dim Opcao_Visualizacao As New Opcoes_Relatorio
 
@@ -532,6 +533,7 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
         Catch ex As Exception
             ' Any failure, including a failed SQL statement, ends the run here. Temporary rows
             ' already inserted remain until the next run deletes them for this user.
+            Cursor = Cursors.Default
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
 
