@@ -403,8 +403,9 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
             ' frm_Nome records this form as the caller before the customer search opens.
             frm_Nome = Name
             Centra_Pesquisa(frm_PesqEntidades, "frm_Clientes", False, False)
-            ' Appends the credit limit to whatever the label holds when the search form returns.
-            lbl_Entidade.Text = lbl_Entidade.Text & Get_Limite_Credito_Extenso(txt_Entidade.Text)
+            ' Appends the credit limit when the search form returns, unless the label already ends with it.
+            Dim Ds_Limite As String = Get_Limite_Credito_Extenso(txt_Entidade.Text)
+            If Not lbl_Entidade.Text.EndsWith(Ds_Limite) Then lbl_Entidade.Text = lbl_Entidade.Text & Ds_Limite
         Catch ex As Exception
 
             Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, Name, Nothing)
@@ -473,7 +474,7 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
                     ' Equal dates pass, since only a strictly earlier end date is flagged. The
                     ' range message does not set e.Cancel, so the user can leave the field with
                     ' the icon still shown.
-                    If CDate(txt_DtEmissao_Final.Text) < CDate(txt_DtEmissao_Inicial.Text) Then
+                    If IsDate(txt_DtEmissao_Inicial.Text) AndAlso CDate(txt_DtEmissao_Final.Text) < CDate(txt_DtEmissao_Inicial.Text) Then
                         Provider_Erro(frm_Principal.ErrorProvider, txt_DtEmissao_Final, "A Data de Emissão Final deve ser Maior que a Data de Emissão Inicial.", ErrorIconAlignment.MiddleLeft)
                     Else
                         Provider_Erro(frm_Principal.ErrorProvider, txt_DtEmissao_Inicial, "", ErrorIconAlignment.MiddleLeft)
