@@ -64,6 +64,7 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
     End Sub
 
     Private Sub txt_Carteira_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Carteira.Validating
+        Dim Rst As ADODB.Recordset = Nothing
         Try
 
             ' While the box holds txt_DescCampo, no lookup runs and e.Cancel stays False, so focus
@@ -81,7 +82,7 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
                 ' any pending input while this handler is still running.
                 Application.DoEvents()
 
-                Dim Rst As New ADODB.Recordset
+                Rst = New ADODB.Recordset
                 Rst.ActiveConnection = CnBanco
                 ' A client-side cursor is needed so RecordCount below gives the real row count. A
                 ' server-side forward-only cursor reports -1, which would skip the "not found"
@@ -123,6 +124,7 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
 
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
+            Call Fechar_Recordset(Rst)
         End Try
     End Sub
 
@@ -160,6 +162,7 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
     End Sub
 
     Private Sub txt_FrPagto_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_FrPagto.Validating
+        Dim Rst As ADODB.Recordset = Nothing
         Try
 
             If txt_FrPagto.Text = txt_DescCampo Then Exit Sub
@@ -171,7 +174,7 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Forma de Pagamento."
                 Application.DoEvents()
 
-                Dim Rst As New ADODB.Recordset
+                Rst = New ADODB.Recordset
                 Rst.ActiveConnection = CnBanco
                 Rst.CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
@@ -201,6 +204,7 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
 
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
+            Call Fechar_Recordset(Rst)
         End Try
     End Sub
 
