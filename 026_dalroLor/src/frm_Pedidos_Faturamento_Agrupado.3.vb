@@ -52,10 +52,10 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
     End Function
 
     Private Sub Ajusta_NrItens()
+        Dim TB_TEMP As ADODB.Recordset = New ADODB.Recordset
         Try
             frm_Principal.st_Status.Text = "Aguarde... Ajustando Itens."
             Application.DoEvents()
-            Dim TB_TEMP As ADODB.Recordset = New ADODB.Recordset
             Dim SQL As String
             With TB_TEMP
                 .ActiveConnection = CnBanco
@@ -87,6 +87,8 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
             frm_Principal.st_Status.Text = "Pronto."
         Catch Exc As Exception
             Trata_Erros(Exc.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            Call Fechar_Recordset(TB_TEMP)
         End Try
     End Sub
 
