@@ -86,10 +86,11 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
                         frm_Principal.st_Status.Text = "Aguarde... Atualizando Observação Simples Nacional."
                         Application.DoEvents()
 
-                        ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO SET DS_OBS = '" & Replace(Observacao, "'", "''") & "' WHERE CD_LANCAMENTO = " & Cod_Lancamento_NF)
                         ' Each amount is rounded to two decimals, and commas become points so the
-                        ' statement always uses a decimal point.
+                        ' statement always uses a decimal point. The share-out runs before the note is
+                        ' written, so a failed share-out leaves the invoice for a later run to complete.
                         ConexaoBd.CnBanco.Execute("SP_RATEIO_CREDITO_ICMS_SIMPLES_NACIONAL_NOTAS_FATURAMENTOS " & Cod_Lancamento_NF & ", " & Nr_Base_Simples_Nacional & ", " & Replace(CDbl(Format(CDbl(Pr_Credito_Simples_Nacional), "Standard")), ",", ".") & ", " & Replace(CDbl(Format(CDbl(vl_Base_Simples_Nacional), "Standard")), ",", ".") & ", " & Replace(CDbl(Format((CDbl(vl_Base_Simples_Nacional) * (CDbl(Pr_Credito_Simples_Nacional) / 100)), "Standard")), ",", "."))
+                        ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO SET DS_OBS = '" & Replace(Observacao, "'", "''") & "' WHERE CD_LANCAMENTO = " & Cod_Lancamento_NF)
                         Procedures.GravarMD5(String.Format("CD_LANCAMENTO = {0}", Cod_Lancamento_NF), "TBL_NOTAS_FATURAMENTO", "")
                     End If
 
