@@ -408,6 +408,7 @@ Public Class frm_Outras_Notas_Complementar
 
             End With
             Call Controla_Botoes(4)
+            Call Loading_Fim(False)
             frm_Principal.st_Status.Text = "Pronto."
         Catch Exc As Exception
             Trata_Erros(Exc.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
