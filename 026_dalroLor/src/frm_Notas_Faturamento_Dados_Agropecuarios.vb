@@ -820,7 +820,7 @@ Public Class frm_Notas_Faturamento_Dados_Agropecuarios
                 sql.AppendLine($"WHERE CD_ID = {_idDefensivoEdicao}")
             Else
                 Campos.Add("CD_LANCAMENTO_NOTA", txtLancamento.Text)
-                Campos.Add("NR_RECEITUARIO", txtReceituario.Text)
+                Campos.Add("NR_RECEITUARIO", $"'{txtReceituario.Text}'")
                 Campos.Add("CD_RESPONSAVEL_TECNICO", CLng(txtResponsavelTecnico.Text))
                 Campos.Add("DT_CADASTRO", "GETDATE()")
                 Campos.Add("CD_USUARIO", Codigo_Usuario)
@@ -917,6 +917,8 @@ Public Class frm_Notas_Faturamento_Dados_Agropecuarios
                 End If
 
                 Deleta_Dados("TBL_DEFENSIVOS_AGRICOLAS", $"CD_ID = {defensivoId}")
+
+                If _idDefensivoEdicao = defensivoId Then _idDefensivoEdicao = 0
 
                 If _defensivosInseridos.Contains(defensivoId) Then
                     _defensivosInseridos.Remove(defensivoId)
