@@ -147,7 +147,7 @@ Public Class frm_Outras_Notas_Informacao_Importacao
                         ' under lbl_ID. After a new record, the arrays are reset to one element,
                         ' so the first search only takes a snapshot.
                         If Vetor_Dados_Anterior.Length > 1 Then
-                            Grava_Vetor_Dados_Tela(Me, "TBL_NOTAS_EMITIDAS_EXPORTACAO", Me.lbl_ID.Text, Vetor_Dados_Atual, Vetor_Dados_Anterior)
+                            Grava_Vetor_Dados_Tela(Me, "TBL_NOTAS_EMITIDAS_INFORMACOES_IMPORTACAO", Me.lbl_ID.Text, Vetor_Dados_Atual, Vetor_Dados_Anterior)
                         End If
                         Vetor_Dados_Anterior = Vetor_Dados_Atual
 
