@@ -288,6 +288,8 @@ Partial Public Class frm_Outras_Notas_Servicos
                 Verifica_Frete = True
             ElseIf CDbl(frm_Outras_Notas.txt_VlSeguro.Text) > 0 Then
                 Verifica_Frete = True
+            ElseIf CDbl(frm_Outras_Notas.txt_VlFrete_NF.Text) > 0 Then
+                Verifica_Frete = True
             End If
 
         Catch Ex As Exception
