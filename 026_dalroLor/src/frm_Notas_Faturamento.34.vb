@@ -240,6 +240,7 @@ Partial Public Class frm_Notas_Faturamento
                     End If
 
                     If X_Grava_Arquivo Then
+                        TbDadosAdicionais.Close()
                         Cursor.Current = Cursors.Default
                         Exit Sub
                     End If
@@ -250,6 +251,7 @@ Partial Public Class frm_Notas_Faturamento
                         MsgBox("Endereço FTP para Gravar Arquivos NF-e não está Configurado para a Filial Atual!" & vbCrLf & _
                                "Não é Possível Gravar/Disponibilizar o XML NF-e OnLine." & vbCrLf & _
                                "Verifique o Cadastro da Filial.", vbExclamation, My.Application.Info.Title)
+                        TbDadosAdicionais.Close()
                         Cursor.Current = Cursors.Default
                         Exit Sub
                     End If
@@ -257,6 +259,7 @@ Partial Public Class frm_Notas_Faturamento
                         MsgBox("Usuário FTP para Gravar Arquivos NF-e não está Configurado para a Filial Atual!" & vbCrLf & _
                                "Não é Possível Gravar/Disponibilizar o XML NF-e OnLine." & vbCrLf & _
                                "Verifique o Cadastro da Filial.", vbExclamation, My.Application.Info.Title)
+                        TbDadosAdicionais.Close()
                         Cursor.Current = Cursors.Default
                         Exit Sub
                     End If
@@ -264,6 +267,7 @@ Partial Public Class frm_Notas_Faturamento
                         MsgBox("Senha FTP para Gravar Arquivos NF-e não está Configurado para a Filial Atual!" & vbCrLf & _
                                "Não é Possível Gravar/Disponibilizar o XML NF-e OnLine." & vbCrLf & _
                                "Verifique o Cadastro da Filial.", vbExclamation, My.Application.Info.Title)
+                        TbDadosAdicionais.Close()
                         Cursor.Current = Cursors.Default
                         Exit Sub
                     End If
@@ -356,6 +360,7 @@ Partial Public Class frm_Notas_Faturamento
                         End If
                         ' When the upload fails, X_GRAVOU_XML_FTP stays unset, so the next call
                         ' tries the upload again.
+                        TbDadosAdicionais.Close()
                         Exit Sub
 
                     End Try
