@@ -79,6 +79,8 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
 
                         If X_Grava Then
 
+                            .Close()
+
                             Cursor.Current = System.Windows.Forms.Cursors.Default
 
                             Exit Sub
@@ -93,6 +95,8 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
                                    "Não é Possível Gravar/Disponibilizar o XML NF-e OnLine." & vbNewLine & _
                                    "Verifique o Cadastro da Filial.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
 
+                            .Close()
+
                             Cursor.Current = System.Windows.Forms.Cursors.Default
 
                             Exit Sub
@@ -105,6 +109,8 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
                                    "Não é Possível Gravar/Disponibilizar o XML NF-e OnLine." & vbNewLine & _
                                    "Verifique o Cadastro da Filial.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
 
+                            .Close()
+
                             Cursor.Current = System.Windows.Forms.Cursors.Default
 
                             Exit Sub
@@ -116,6 +122,8 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
                             MsgBox("Senha FTP para Gravar Arquivos NF-e não está Configurado para a Filial Atual!" & vbNewLine & _
                                    "Não é Possível Gravar/Disponibilizar o XML NF-e OnLine." & vbNewLine & _
                                    "Verifique o Cadastro da Filial.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+
+                            .Close()
 
                             Cursor.Current = System.Windows.Forms.Cursors.Default
 
@@ -228,6 +236,7 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
 
                             ' Leaves before X_GRAVOU_XML_FTP is set, so a failed upload is not
                             ' recorded and the next call without a forced resend tries again.
+                            .Close()
                             Exit Sub
                         End Try
 
