@@ -497,6 +497,7 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
 
                             ' Leaves before X_GRAVOU_XML_FTP is set, so a failed upload is not
                             ' recorded and the next call without a forced resend tries again.
+                            .Close()
                             Exit Sub
                         Finally
                             If ioStream IsNot Nothing Then ioStream.Dispose()
