@@ -7,7 +7,8 @@ Imports dalroLor
 ''' The remarks that the other notes screen (frm_Outras_Notas) writes when it bills a note: the cross-remarks with
 ''' the linked sale invoice of a third-party order and the taxes of the import additions, against a schema of this
 ''' test in the PostgreSQL test database (SQL Server's dialect translated: DBO., WITH (NOLOCK), ISNULL, and "+" of
-''' texts as "||").
+''' texts as "||"). Also the note's detail screens (value adjustment, services), which read the open note from the
+''' program's frm_Outras_Notas; each message box is answered by closing it, which is no "No".
 ''' </summary>
 Public Class Outras_Notas_Observacoes_Tests
 
@@ -85,6 +86,88 @@ Public Class Outras_Notas_Observacoes_Tests
             End Sub)
         Assert.Empty(Mensagens)
         Assert.Equal({"MERCADORIA IMPORTADA Valor Pis: 1,50 Valor Cofins: 7,00 Valor Outras: 0,00 Valor FCP ICMS: 0,00"}, Obs)
+    End Sub
+
+    ''' <summary>SQL Server's dialect of the detail screens, for PostgreSQL: the note's total procedure is not run.</summary>
+    Private Shared Function Traduzir_Detalhe(Sql As String) As String
+        Return If(Sql.TrimStart().StartsWith("SP_TOTAL_NOTAS_EMITIDAS"), "SELECT 1", Tela_Teste.Sem_Dialeto(Sql))
+    End Function
+
+    ''' <summary>
+    ''' Runs Acao with a designer-built screen of note 20 made the program's frm_Outras_Notas, the open note that the
+    ''' detail screens read, in schema Esquema made by Tabelas.
+    ''' </summary>
+    Private Shared Function Na_Nota_Aberta(Esquema As String, Tabelas As String, Acao As Action(Of frm_Outras_Notas)) As List(Of String)
+        Return Tela_Teste.Na_Filial(Esquema, Tabelas, AddressOf Traduzir_Detalhe,
+            Sub()
+                Thread.CurrentThread.CurrentCulture = New CultureInfo("pt-BR")
+                Dim Forms = Tela_Teste.Formularios()
+                Dim Aberta = Forms.GetType().GetField("m_frm_Outras_Notas", BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
+                Using Tela = Tela_Teste.Desenhada(Of frm_Outras_Notas)()
+                    Achar(Of Label)(Tela, "lbl_Cod").Text = "20"
+                    Aberta.SetValue(Forms, Tela)
+                    Try
+                        Acao(Tela)
+                    Finally
+                        Aberta.SetValue(Forms, Nothing)
+                    End Try
+                End Using
+            End Sub)
+    End Function
+
+    ''' <summary>
+    ''' Note 20 has one item, with an ICMS base of 100,00: an adjustment of -100,00 to the base, which takes it to zero
+    ''' as the adjustments of the other taxes may, is written to the item.
+    ''' </summary>
+    <Fact>
+    Public Sub Ajuste_negativo_igual_a_base_do_ICMS_e_gravado_no_item()
+        Dim Ajustes As String() = Nothing
+        Variaveis.Cod_Grupo_Usuario = ""
+        Variaveis.X_Permissoes_Usuario_por_Filial = False
+        Dim Mensagens = Na_Nota_Aberta("i83a_ajuste",
+            "CREATE TABLE SEL_PESQUISA_PERMISSOES_USUARIOS (DS_NOMEFORM VARCHAR(60), CD_CODUSUARIO INT, X_INCLUIR BOOLEAN, X_ALTERAR BOOLEAN, X_EXCLUIR BOOLEAN); " &
+            "INSERT INTO SEL_PESQUISA_PERMISSOES_USUARIOS VALUES ('frm_Outras_Notas_Ajuste', 1, TRUE, TRUE, TRUE); " &
+            "CREATE TABLE TBL_NOTAS_EMITIDAS_ITENS (CD_NOTA INT, CD_ITEM INT, VL_BASE_ICMS NUMERIC(15,2), VL_TOTAL NUMERIC(15,2), VL_AJUSTE_BASE_ICMS NUMERIC(15,2) DEFAULT 0); " &
+            "INSERT INTO TBL_NOTAS_EMITIDAS_ITENS (CD_NOTA, CD_ITEM, VL_BASE_ICMS, VL_TOTAL) VALUES (20, 1, 100, 100)",
+            Sub(Nota)
+                Achar(Of TextBox)(Nota, "ed_VlBase_ICMS").Text = "100,00"
+                Using Tela As New frm_Outras_Notas_Ajuste
+                    Levantar(Tela, "OnLoad", EventArgs.Empty)
+                    Achar(Of TextBox)(Tela, "txt_Valor").Text = "-100,00"
+                    Achar(Of ToolStrip)(Tela, "bar_Menu").Items("btn_Executar").PerformClick()
+                End Using
+                Ajustes = Tela_Teste.Linhas("SELECT VL_AJUSTE_BASE_ICMS FROM TBL_NOTAS_EMITIDAS_ITENS")
+            End Sub)
+        Assert.DoesNotContain(Mensagens, Function(Texto) CStr(Texto).Contains("abaixo do Permitido"))
+        Assert.Equal({"-100,00"}, Ajustes)
+    End Sub
+
+    ''' <summary>
+    ''' Note 20 carries 50,00 of freight and no other costs or insurance: saving a service, after the question that
+    ''' freight, other costs and insurance are cleared for the apportionment, clears the freight of the note and of
+    ''' the note's screen.
+    ''' </summary>
+    <Fact>
+    Public Sub Servico_gravado_com_frete_na_nota_zera_o_frete()
+        Dim Frete As String() = Nothing, Frete_Tela As String = Nothing
+        Dim Mensagens = Na_Nota_Aberta("i83a_servicos",
+            "CREATE TABLE TBL_NOTAS_EMITIDAS (CD_NOTA INT, VL_FRETE NUMERIC(15,2), VL_SEGURO NUMERIC(15,2), VL_OUTRAS NUMERIC(15,2)); " &
+            "INSERT INTO TBL_NOTAS_EMITIDAS VALUES (20, 50, 0, 0)",
+            Sub(Nota)
+                Achar(Of TextBox)(Nota, "txt_VlFrete_NF").Text = "50,00"
+                Achar(Of TextBox)(Nota, "txt_VlOutras").Text = "0,00"
+                Achar(Of TextBox)(Nota, "txt_VlSeguro").Text = "0,00"
+                Using Tela As New frm_Outras_Notas_Servicos
+                    Achar(Of TextBox)(Tela, "ed_Nota").Text = "20"
+                    Achar(Of ToolStrip)(Tela, "bar_Menu").Items("btn_Salvar").Enabled = True
+                    GetType(frm_Outras_Notas_Servicos).GetMethod("Gravar", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Tela, {CByte(0)})
+                End Using
+                Frete = Tela_Teste.Linhas("SELECT VL_FRETE FROM TBL_NOTAS_EMITIDAS")
+                Frete_Tela = Achar(Of TextBox)(Nota, "txt_VlFrete_NF").Text
+            End Sub)
+        Assert.Contains(Mensagens, Function(Texto) CStr(Texto).StartsWith("Os Valores de Frete"))
+        Assert.Equal({"0,00"}, Frete)
+        Assert.Equal("0,00", Frete_Tela)
     End Sub
 
 End Class
