@@ -20,7 +20,7 @@ Partial Public Class frm_Pedidos
             frm_Principal.st_Status.Text = "Aguarde... Buscando Dados Padrão."
             Application.DoEvents()
 
-            Dim ValorCarteira As ADODB.Field
+            Dim ValorCarteira As Object
             Dim ValorFormaPagamento As Object
             Dim rs_Consulta = New ADODB.Recordset
             Dim xSql As String
@@ -37,8 +37,8 @@ Partial Public Class frm_Pedidos
 
                 Abrir_RecordSet(Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, rs_Consulta, xSql)
                 xSql = String.Empty
-                ValorCarteira = rs_Consulta.Fields("CD_CARTEIRA")
-                ValorFormaPagamento = rs_Consulta.Fields("CD_FORMA_PAGAMENTO")
+                ValorCarteira = If(.RecordCount > 0, rs_Consulta.Fields("CD_CARTEIRA").Value, Nothing)
+                ValorFormaPagamento = If(.RecordCount > 0, rs_Consulta.Fields("CD_FORMA_PAGAMENTO").Value, Nothing)
                 If .RecordCount > 0 Then
 
                     If Not IsDBNull(.Fields("CD_TABELA_PRECO").Value) Then
