@@ -72,8 +72,8 @@ Partial Public Class frm_Pedidos
                             ' The opening parenthesis here and the closing one on the last type
                             ' keep the OR list grouped under the CD_PEDIDO condition. For example,
                             ' "A;B" gives "(CD_PEDIDO = 10) AND (CD_TIPO_ITEM = 'A' OR
-                            ' CD_TIPO_ITEM = 'B')".
-                            vClausula = vClausula & " AND " & "(CD_TIPO_ITEM = '" & Replace(vTipos_Itens(vColuna), "'", "''") & "'"
+                            ' CD_TIPO_ITEM = 'B')". A single type closes its own parenthesis.
+                            vClausula = vClausula & " AND " & "(CD_TIPO_ITEM = '" & Replace(vTipos_Itens(vColuna), "'", "''") & "'" & IIf(vTipos_Itens.Length = 1, ")", "")
                         ElseIf vColuna = vTipos_Itens.Length - 1 Then
                             vClausula = vClausula & " OR " & "CD_TIPO_ITEM = '" & Replace(vTipos_Itens(vColuna), "'", "''") & "')"
                         Else
@@ -158,6 +158,7 @@ Partial Public Class frm_Pedidos
                         ' If no numeric identity comes back, the header stays without items or
                         ' consumption.
                         If IsNumeric(vCod_Ordem_Producao) Then
+                            vCod_Ordem_Producao_Produto_Produzido = 1
 
                             'Grava OBS do Item
                             If X_Gravar_OBS_Item_Ordem_Producao Then
@@ -168,8 +169,8 @@ Partial Public Class frm_Pedidos
 
                             ' Decimals are written through Replace(",", ".") because CDbl turns
                             ' into text with the current culture's separator. For example, 2,5
-                            ' becomes 2.5. A null quantity, height or width makes CDbl throw after
-                            ' the header above already exists.
+                            ' becomes 2.5. A null height or width is written as NULL; a null
+                            ' quantity makes CDbl throw after the header above already exists.
                             frm_Principal.st_Status.Text = "Aguarde... Gravando Produtos Produzidos - Itens."
                             Application.DoEvents()
 
@@ -204,16 +205,16 @@ Partial Public Class frm_Pedidos
                                             "'" & Replace(.Fields("DS_UNIDADE").Value & "", "'", "''") & "', " & _
                                             "" & Replace(CDbl(.Fields("NR_QUANTIDADE").Value), ",", ".") & ", " & _
                                             "" & Replace(CDbl(.Fields("NR_QUANTIDADE").Value), ",", ".") & ", " & _
-                                            "" & Replace(CDbl(.Fields("NR_ALTURA_ITEM").Value), ",", ".") & ", " & _
-                                            "" & Replace(CDbl(.Fields("NR_LARGURA_ITEM").Value), ",", ".") & ", " & _
+                                            "" & If(IsDBNull(.Fields("NR_ALTURA_ITEM").Value), "NULL", Replace(CDbl(.Fields("NR_ALTURA_ITEM").Value), ",", ".")) & ", " & _
+                                            "" & If(IsDBNull(.Fields("NR_LARGURA_ITEM").Value), "NULL", Replace(CDbl(.Fields("NR_LARGURA_ITEM").Value), ",", ".")) & ", " & _
                                             " GETDATE(),  " & _
                                             " GETDATE(), " & _
                                             IIf(Trim(vDs_OBS) <> "", "'" & Replace(vDs_OBS, "'", "''") & "'", "NULL") & " , " & _
                                             IIf(IsDBNull(.Fields("CD_ALMOXARIFADO").Value), "NULL", .Fields("CD_ALMOXARIFADO").Value) & _
                                             ")")
 
-                            ' The same counter is also overwritten by the consumption numbering
-                            ' further down.
+                            ' The counter starts again at 1 for each production order; the
+                            ' consumption numbering further down reuses it.
                             vCod_Ordem_Producao_Produto_Produzido = vCod_Ordem_Producao_Produto_Produzido + 1
 
                             'Gera Consumo de matéria prima com base na ficha técnica do produto------------------------------------------------------
