@@ -11,6 +11,7 @@ Partial Public Class frm_Pedidos
                                     Optional origem As Integer = 0)
         '10/09/2022 desconto por forma de pagamento query
         '17/01/2025 alterada a chamada para exibir no topo do form pai
+        Dim TbForma_Pagamento As New ADODB.Recordset, Sql As String = ""
         Try
             ' The payment code is concatenated straight into the SQL, so only numeric text gets
             ' past this point; an empty or non-numeric code returns with no discount check at all.
@@ -18,7 +19,6 @@ Partial Public Class frm_Pedidos
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Desconto Forma de Pagamento."
             ' Lets the status text repaint before the query blocks the UI thread.
             Application.DoEvents()
-            Dim TbForma_Pagamento As New ADODB.Recordset, Sql As String = ""
             With TbForma_Pagamento
                 .ActiveConnection = CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
@@ -130,6 +130,7 @@ Partial Public Class frm_Pedidos
             Exit Sub
         Catch ex As Exception
             ' A non-numeric amount in any total or discount box makes CDbl throw and ends here.
+            Fechar_Recordset(TbForma_Pagamento)
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
