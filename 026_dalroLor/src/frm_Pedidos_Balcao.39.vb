@@ -270,7 +270,7 @@ Partial Public Class frm_Pedidos_Balcao
 			If tipoNf = 1 Then
 				cdNota = CInt(If(Busca_Valor_Parametros("SELECT CD_NOTA FROM DBO.TBL_NOTAS_EMITIDAS WHERE CD_PEDIDO = ?", CLng(lbl_Cod.Text)), 0))
 
-				If IsNumeric(cdNota) Then
+				If cdNota <> 0 Then
 
 					frm_Nome = "CHAMOU_CADASTRO"
 					frm_Chamou = Me.Name
@@ -283,7 +283,7 @@ Partial Public Class frm_Pedidos_Balcao
 				cdLancamento = Convert.ToString(Busca_Valor_Parametros("SELECT CD_LANCAMENTO FROM DBO.TBL_NOTAS_FATURAMENTO WHERE CD_PEDIDO = ?", CLng(lbl_Cod.Text)))
 
 				If Not IsNumeric(cdLancamento) Then
-					cdLancamento = Convert.ToString(Busca_Valor_Parametros("SELECT CD_LANCAMENTO FROM DBO.TBL_NOTAS_FATURAMENTO WHERE CD_PEDIDO = ? OR (';' + CD_PEDIDOS_IMPORTADOS + ';' LIKE ?)", CLng(lbl_Cod.Text), "%" & Trim(lbl_Cod.Text) & "%"))
+					cdLancamento = Convert.ToString(Busca_Valor_Parametros("SELECT CD_LANCAMENTO FROM DBO.TBL_NOTAS_FATURAMENTO WHERE CD_PEDIDO = ? OR (';' + CD_PEDIDOS_IMPORTADOS + ';' LIKE ?)", CLng(lbl_Cod.Text), "%[^0-9]" & Trim(lbl_Cod.Text) & "[^0-9]%"))
 				End If
 
 				If IsNumeric(cdLancamento) Then
