@@ -168,8 +168,8 @@ Partial Public Class frm_Ordem_Producao_Controle_Lotes
                                                     "'" & .Fields("DS_UNIDADE").Value & "', " & _
                                                     "" & Replace(CDbl(.Fields("NR_QUANTIDADE").Value), ",", ".") & ", " & _
                                                     "" & Replace(CDbl(.Fields("NR_QUANTIDADE").Value), ",", ".") & ", " & _
-                                                    "" & Replace(CDbl(.Fields("NR_ALTURA_ITEM").Value), ",", ".") & ", " & _
-                                                    "" & Replace(CDbl(.Fields("NR_LARGURA_ITEM").Value), ",", ".") & ", " & _
+                                                    "" & If(IsDBNull(.Fields("NR_ALTURA_ITEM").Value), "NULL", Replace(CDbl(.Fields("NR_ALTURA_ITEM").Value), ",", ".")) & ", " & _
+                                                    "" & If(IsDBNull(.Fields("NR_LARGURA_ITEM").Value), "NULL", Replace(CDbl(.Fields("NR_LARGURA_ITEM").Value), ",", ".")) & ", " & _
                                                     "GETDATE(),   " & _
                                                     "GETDATE()," & _
                                                     "" & IIf(Trim(_DS_OBS_Item) <> "", "'" & Replace(_DS_OBS_Item, "'", "''") & "'", "NULL") & " , " & _
