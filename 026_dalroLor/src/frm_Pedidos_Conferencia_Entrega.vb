@@ -969,6 +969,8 @@ Public Class frm_Pedidos_Conferencia_Entrega
                         frm_Nome = "frm_Pedidos_Conferencia_Entrega"
                         Centra_Pesquisa_Sem_Maximizar(frm_PesqMateriais)
                         cdProduto = txt_Produto.Text
+                        .Find("CD_MATERIAL = " & cdProduto)
+                        If .EOF Then .MoveFirst()
                     Else
                         txt_Produto.Text = .Fields("CD_MATERIAL").Value
                         lbl_Produto.Text = .Fields("DS_MATERIAL").Value
@@ -1000,12 +1002,14 @@ Public Class frm_Pedidos_Conferencia_Entrega
                             If lbl_NrQuantidade.Text <= 0 Then
                                 MsgBox("Quantidade deve ser Maior que Zero!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                                 If txt_Produto.Enabled Then txt_Produto.Focus()
+                                .Close()
                                 Exit Sub
                             End If
 
                             If lbl_NrQuantidade.Text > 99999 Then
                                 MsgBox("Quantidade Máxima Permitida: 99.999,00", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                                 If txt_Produto.Enabled Then txt_Produto.Focus()
+                                .Close()
                                 Exit Sub
                             End If
 
