@@ -12,7 +12,7 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
 
     ''' <summary>
     ''' Keeps only digits and ';' so the text can be spliced into the SQL as a list of numeric
-    ''' codes. For example, "12; 3a;4" gives "12;3;4". Nothing gives "".
+    ''' codes, without empty entries. For example, "12; 3a;4;" gives "12;3;4". Nothing gives "".
     ''' </summary>
     Private Function Filtrar_Codigos(ByVal Texto As String) As String
 
@@ -24,7 +24,7 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
             If (Caractere >= "0"c AndAlso Caractere <= "9"c) OrElse Caractere = ";"c Then Resultado = Resultado & Caractere
         Next
 
-        Return Resultado
+        Return String.Join(";", Resultado.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries))
 
     End Function
 
@@ -52,18 +52,18 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
                 Filtro_SQL = Filtro_SQL & " AND (CD_EMPRESA = " & Codigo_Empresa & ")"
                 ' Each ';' becomes an OR on the same column, so "1;3" gives "(CD_FILIAL = 1 OR
                 ' CD_FILIAL = 3)". The parentheses keep the ORs inside the AND chain.
-                If Trim(txt_Filial.Text) <> "" Then Filtro_SQL = Filtro_SQL & " AND (CD_FILIAL = " & Replace(Filtrar_Codigos(txt_Filial.Text), ";", " OR CD_FILIAL = ") & ")"
-                If Trim(txt_Entidade.Text) <> "" Then Filtro_SQL = Filtro_SQL & " AND (CD_CLIENTE = " & Replace(Filtrar_Codigos(txt_Entidade.Text), ";", " OR CD_CLIENTE = ") & ")"
-                If Trim(txt_FrPagto.Text) <> "" Then Filtro_SQL = Filtro_SQL & " AND (CD_FORMA_PAGAMENTO = " & Replace(Filtrar_Codigos(txt_FrPagto.Text), ";", " OR CD_FORMA_PAGAMENTO = ") & ")"
-                If Trim(txt_Carteira.Text) <> "" Then Filtro_SQL = Filtro_SQL & " AND (CD_CARTEIRA = " & Replace(Filtrar_Codigos(txt_Carteira.Text), ";", " OR CD_CARTEIRA = ") & ")"
+                If Filtrar_Codigos(txt_Filial.Text) <> "" Then Filtro_SQL = Filtro_SQL & " AND (CD_FILIAL = " & Replace(Filtrar_Codigos(txt_Filial.Text), ";", " OR CD_FILIAL = ") & ")"
+                If Filtrar_Codigos(txt_Entidade.Text) <> "" Then Filtro_SQL = Filtro_SQL & " AND (CD_CLIENTE = " & Replace(Filtrar_Codigos(txt_Entidade.Text), ";", " OR CD_CLIENTE = ") & ")"
+                If Filtrar_Codigos(txt_FrPagto.Text) <> "" Then Filtro_SQL = Filtro_SQL & " AND (CD_FORMA_PAGAMENTO = " & Replace(Filtrar_Codigos(txt_FrPagto.Text), ";", " OR CD_FORMA_PAGAMENTO = ") & ")"
+                If Filtrar_Codigos(txt_Carteira.Text) <> "" Then Filtro_SQL = Filtro_SQL & " AND (CD_CARTEIRA = " & Replace(Filtrar_Codigos(txt_Carteira.Text), ";", " OR CD_CARTEIRA = ") & ")"
                 ' With no series given, only NF-e species invoices are listed.
-                If Trim(txt_SerieNF.Text) <> "" Then
+                If Filtrar_Codigos(txt_SerieNF.Text) <> "" Then
                     Filtro_SQL = Filtro_SQL & " AND (CD_SERIE_NF = " & Replace(Filtrar_Codigos(txt_SerieNF.Text), ";", " OR CD_SERIE_NF = ") & ")"
                 Else
                     Filtro_SQL = Filtro_SQL & " AND (DS_ESPECIE_NF = 'NFE')"
                 End If
-                ' The document number range is applied only when the final number is filled in.
-                If Trim(txt_NrDocumento_Final.Text) <> "" Then Filtro_SQL = Filtro_SQL & " AND (NR_DOCUMENTO BETWEEN " & Filtrar_Codigos(txt_NrDocumento_Inicial.Text) & " AND " & Filtrar_Codigos(txt_NrDocumento_Final.Text) & ")"
+                ' The document number range is applied only when both numbers are filled in.
+                If Filtrar_Codigos(txt_NrDocumento_Inicial.Text) <> "" AndAlso Filtrar_Codigos(txt_NrDocumento_Final.Text) <> "" Then Filtro_SQL = Filtro_SQL & " AND (NR_DOCUMENTO BETWEEN " & Filtrar_Codigos(txt_NrDocumento_Inicial.Text) & " AND " & Filtrar_Codigos(txt_NrDocumento_Final.Text) & ")"
 
                 ' The authorized search reuses the pending filter by swapping the exact text
                 ' "(CD_STATUS = 1)" built above, so the two strings must stay identical. Both
