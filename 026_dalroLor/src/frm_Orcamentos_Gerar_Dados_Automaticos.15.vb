@@ -324,12 +324,14 @@ Partial Public Class frm_Orcamentos_Gerar_Dados_Automaticos
 
                             frm_Principal.st_Status.Text = "Aguarde... Atualizando Observação Simples Nacional."
                             Application.DoEvents()
-                            CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO SET DS_OBS = '" & Replace(Observacao, "'", "''") & "' WHERE CD_LANCAMENTO = " & Cod_Lancamento_NF)
                             ' Each number is rounded to two decimals through "Standard", parsed
                             ' back to drop the thousands separator, and then given a dot decimal.
                             ' Under a comma-decimal culture, 1234.567 becomes "1.234,57", then
                             ' 1234.57, then "1234.57". Nr_Base_Simples_Nacional is passed as is.
+                            ' The share-out runs before the note is written, so a failed share-out
+                            ' leaves the invoice for a later run to complete.
                             CnBanco.Execute("SP_RATEIO_CREDITO_ICMS_SIMPLES_NACIONAL_NOTAS_FATURAMENTOS " & Cod_Lancamento_NF & ", " & Nr_Base_Simples_Nacional & ", " & Replace(CDbl(Format(CDbl(Pr_Credito_Simples_Nacional), "Standard").ToString), ",", ".") & ", " & Replace(CDbl(Format(CDbl(Vl_Icms), "Standard").ToString), ",", ".") & ", " & Replace(CDbl(Format((Vl_Icms * (Pr_Credito_Simples_Nacional / 100)), "Standard").ToString), ",", "."))
+                            CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO SET DS_OBS = '" & Replace(Observacao, "'", "''") & "' WHERE CD_LANCAMENTO = " & Cod_Lancamento_NF)
                             ' This runs after both statements that change the invoice row.
                             Call GravarMD5(String.Format("CD_LANCAMENTO = {0}", Cod_Lancamento_NF), "TBL_NOTAS_FATURAMENTO", "")
                         End If
