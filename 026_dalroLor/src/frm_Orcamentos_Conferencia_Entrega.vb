@@ -918,12 +918,14 @@ Public Class frm_Orcamentos_Conferencia_Entrega
                             If CDbl(lbl_NrQuantidade.Text) <= 0 Then
                                 MsgBox("Quantidade deve ser Maior que Zero!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                                 If txt_Produto.Enabled Then txt_Produto.Focus()
+                                TbConsulta.Close()
                                 Exit Sub
                             End If
 
                             If CDbl(lbl_NrQuantidade.Text) > 99999 Then
                                 MsgBox("Quantidade Máxima Permitida: 99.999,00", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                                 If txt_Produto.Enabled Then txt_Produto.Focus()
+                                TbConsulta.Close()
                                 Exit Sub
                             End If
 
