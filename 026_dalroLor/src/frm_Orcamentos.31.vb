@@ -334,12 +334,12 @@ Partial Public Class frm_Orcamentos
     End Function
 
     Private Function BuscarDestinoOperacao() As Enumeradores.TipoDestinoMovimentacao
-        Dim ufVendedor = BuscarUf(CInt(txt_Vendedor.Text))
+        Dim ufEmpresa = frm_Principal.st_UF.Text
         Dim ufCliente = BuscarUf(CInt(txt_Cliente.Text))
 
-        ' Visual Basic string comparison treats Nothing and "" as equal, so two entities without a
-        ' state count as Interna. If only one has a state, the result is Interestadual.
-        If ufVendedor <> ufCliente Then
+        ' Visual Basic string comparison treats Nothing and "" as equal, so a branch and a client
+        ' without a state count as Interna. If only one has a state, the result is Interestadual.
+        If ufEmpresa <> ufCliente Then
             Return Enumeradores.TipoDestinoMovimentacao.Interestadual
         Else
             Return Enumeradores.TipoDestinoMovimentacao.Interna
