@@ -147,12 +147,12 @@ Partial Public Class frm_Pedidos_Balcao
             End With
 
             ' The two subqueries take FCP-ST from the order's items and the service discount from
-            ' its services. Weights and quantity are not wrapped in ISNULL, and a Null in those
-            ' fields makes the assignment to a text box raise.
+            ' its services. Weights and quantity are wrapped in ISNULL, so a Null in those fields
+            ' reads as zero.
             Sql = "SELECT " & _
                   "ISNULL(SUM(NR_ITENS),0) AS NR_ITENS, " & _
                   "ISNULL(SUM(VL_DESCONTO_ITENS),0) AS VL_DESCONTO_ITENS, " & _
-                  "ISNULL(SUM(VL_DESCONTO_SERVICO),0) AS VL_DESCONTO_SERVICO, " & _
+                  "ISNULL(SUM(VL_DESCONTO_SERVICO),0) AS VL_DESCONTO_SERVICO_PEDIDO, " & _
                   "ISNULL(SUM(VL_FRETE),0) AS VL_FRETE, " & _
                   "ISNULL(SUM(VL_OUTRAS),0) AS VL_OUTRAS, " & _
                   "ISNULL(SUM(VL_DESCONTO_ITENS),0) AS VL_DESCONTO_ITENS, " & _
@@ -167,9 +167,9 @@ Partial Public Class frm_Pedidos_Balcao
                   "ISNULL(SUM(VL_ICMS_SUBST),0)  AS VL_ICMS_SUBST, " & _
                   "ISNULL(SUM(VL_TOTAL),0) AS VL_TOTAL, " & _
                   "ISNULL(SUM(VL_DESCONTO_PIS_COFINS),0) AS VL_DESCONTO_PIS_COFINS, " & _
-                  "SUM(NR_PESO_BRUTO) AS NR_PESO_BRUTO, " & _
-                  " SUM(NR_PESO_LIQUIDO) AS NR_PESO_LIQUIDO, " & _
-                  "SUM(NR_QUANTIDADE) AS NR_QUANTIDADE, " & _
+                  "ISNULL(SUM(NR_PESO_BRUTO),0) AS NR_PESO_BRUTO, " & _
+                  " ISNULL(SUM(NR_PESO_LIQUIDO),0) AS NR_PESO_LIQUIDO, " & _
+                  "ISNULL(SUM(NR_QUANTIDADE),0) AS NR_QUANTIDADE, " & _
                   "ISNULL((SELECT SUM(VL_FCP_ST) FROM TBL_PEDIDOS_ITENS WHERE TBL_PEDIDOS_ITENS.CD_PEDIDO = TBL_PEDIDOS.CD_PEDIDO), 0) AS VL_FCP_ST ," & _
                   "ISNULL((SELECT SUM(VL_DESCONTO) FROM TBL_PEDIDOS_SERVICOS WHERE TBL_PEDIDOS_SERVICOS.CD_PEDIDO = TBL_PEDIDOS.CD_PEDIDO), 0) AS VL_DESCONTO_SERVICO, " & _
                   "ISNULL(SUM(VL_BASE_IMPOSTO_SELETIVO),0) AS VL_BASE_IMPOSTO_SELETIVO, " & _
