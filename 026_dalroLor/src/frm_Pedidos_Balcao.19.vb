@@ -26,12 +26,12 @@ Partial Public Class frm_Pedidos_Balcao
 
 
             If IsNumeric(lbl_Cod.Text) Then
-                ' Before an item is saved, the order's header discount is zeroed both in the table
-                ' and on screen, and Requery reloads it. The discount is recomputed from the
-                ' percentage near the end of this method, after the new totals exist.
+                ' Before an item is saved, the order's header discount is zeroed in the table and
+                ' its value on screen, and Requery reloads it. The percentage stays on screen, and
+                ' the discount is recomputed from it near the end of this method, after the new
+                ' totals exist.
                 Executar_Comando("UPDATE DBO.TBL_PEDIDOS SET VL_DESCONTO = 0, PR_DESCONTO = 0 WHERE CD_PEDIDO = ?", lbl_Cod.Text)
                 txt_VlDesconto.Text = "0,00"
-                txt_PrDesconto.Text = "0,00"
                 TbOrcamentos.Requery()
             End If
 
@@ -85,7 +85,7 @@ Partial Public Class frm_Pedidos_Balcao
 
             If IsNumeric(txt_Moeda.Text) Then
                 If txt_VlUnitario_Moeda.Enabled = True Then
-                    If IsNumeric(txt_VlUnitario_Moeda.Text) > 0 Then
+                    If Not IsNumeric(txt_VlUnitario_Moeda.Text) OrElse CDbl(txt_VlUnitario_Moeda.Text) <= 0 Then
 
                         Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_VlUnitario_Moeda, "O Valor Unitário Moeda deve ser Maior que Zero.", ErrorIconAlignment.MiddleLeft)
 
@@ -216,7 +216,7 @@ Partial Public Class frm_Pedidos_Balcao
                                 ' quote orders do not count as pending.
                                 Pedidos_Pendentes = Funcoes.Sum_Campo_Tabela("NR_QUANTIDADE",
                                                                              "SEL_PEDIDOS_ITENS",
-                                                                             "CD_MATERIAL = " & txt_Produto.Text & " AND X_FINALIZACAO = 0 AND X_PERDIDO = 0 AND X_ORCAMENTO = 0 AND CD_EMPRESA = " & Variaveis.Codigo_Empresa & " AND CD_FILIAL = " & Variaveis.Codigo_Filial & " AND CD_PEDIDO <> " & lbl_Cod.Text & "")
+                                                                             "CD_MATERIAL = " & txt_Produto.Text & " AND X_FINALIZACAO = 0 AND X_PERDIDO = 0 AND X_ORCAMENTO = 0 AND CD_EMPRESA = " & Variaveis.Codigo_Empresa & " AND CD_FILIAL = " & Variaveis.Codigo_Filial & " AND CD_PEDIDO <> " & If(IsNumeric(lbl_Cod.Text), lbl_Cod.Text, "0") & "")
 
                                 ' An empty or non-numeric sum means there are no other open
                                 ' orders, so it is treated as 0 before CDbl.
