@@ -374,7 +374,7 @@ Partial Public Class frm_Pedidos_Balcao
                 End If
 
                 If IsNumeric(ed_Vl_Desconto_Produtos.Text) Then
-                    .Fields("VL_DESCONTO_ITENS").Value = CDbl(txt_VlDescontoItem.Text)
+                    .Fields("VL_DESCONTO_ITENS").Value = CDbl(ed_Vl_Desconto_Produtos.Text)
                 End If
                 If IsNumeric(ed_Vl_Desconto_Servico.Text) Then
                     .Fields("VL_DESCONTO_SERVICO").Value = CDbl(ed_Vl_Desconto_Servico.Text)
