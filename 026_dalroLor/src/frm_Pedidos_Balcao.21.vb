@@ -112,13 +112,12 @@ Partial Public Class frm_Pedidos_Balcao
                 ' ''  Atualiza Relacionamento com Produto
                 ' ''  =====================================================================================================
                 If Not IsDBNull(TbOrcamentosItens.Fields("DS_MATERIAL").Value) Then lbl_Produto.Text = TbOrcamentosItens.Fields("DS_MATERIAL").Value
-                ' These three columns have no NULL guard. A NULL makes CType throw, and the catch
-                ' below then skips every later step, including Loading_Fim.
-                lbl_Produto.Text &= "  Vl. Venda Dois: " & Format(CType(TbOrcamentosItens.Fields("VL_VENDA_DOIS").Value, Double), "#,#######0.0000000")
-                lbl_Produto.Text &= "  Vl. Custo Gerencial: " & Format(CType(TbOrcamentosItens.Fields("VL_CUSTO_GERENCIAL").Value, Double), "#,######0.00000")
+                ' A NULL in any of these three columns shows an empty value after its caption.
+                lbl_Produto.Text &= "  Vl. Venda Dois: " & If(IsNumeric(TbOrcamentosItens.Fields("VL_VENDA_DOIS").Value), Format(CDbl(TbOrcamentosItens.Fields("VL_VENDA_DOIS").Value), "#,#######0.0000000"), "")
+                lbl_Produto.Text &= "  Vl. Custo Gerencial: " & If(IsNumeric(TbOrcamentosItens.Fields("VL_CUSTO_GERENCIAL").Value), Format(CDbl(TbOrcamentosItens.Fields("VL_CUSTO_GERENCIAL").Value), "#,######0.00000"), "")
                 ' This assignment replaces any earlier text, so stock figures from a previous line
                 ' never pile up.
-                lbl_Estoque.Text = "Vl. Mínimo Venda: " & Format(CType(TbOrcamentosItens.Fields("VL_MINIMO_VENDA").Value, Double), "#,######0.00000")
+                lbl_Estoque.Text = "Vl. Mínimo Venda: " & If(IsNumeric(TbOrcamentosItens.Fields("VL_MINIMO_VENDA").Value), Format(CDbl(TbOrcamentosItens.Fields("VL_MINIMO_VENDA").Value), "#,######0.00000"), "")
 
                 If Not IsDBNull(TbOrcamentosItens.Fields("NR_ITEM_ORDEM_COMPRA").Value) Then txt_NroItemOrdemCompra.Text = CType(TbOrcamentosItens.Fields("NR_ITEM_ORDEM_COMPRA").Value, String)
                 If Not IsDBNull(TbOrcamentosItens.Fields("DS_PEDIDO_COMPRA").Value) Then txt_NroPedidoCompra.Text = CType(TbOrcamentosItens.Fields("DS_PEDIDO_COMPRA").Value, String)
@@ -183,9 +182,9 @@ Partial Public Class frm_Pedidos_Balcao
                 If Not IsDBNull(TbOrcamentosItens.Fields("VL_DESCONTO").Value) Then txt_VlDescontoItem.Text = TbOrcamentosItens.Fields("VL_DESCONTO").Value
                 If Not IsDBNull(TbOrcamentosItens.Fields("PR_DESCONTO").Value) Then txt_PrDescontoItem.Text = TbOrcamentosItens.Fields("PR_DESCONTO").Value
 
-                ' The net value is total minus discount, so 200 - 15 gives 185. A NULL in either
-                ' column throws here, even though the discount copy above was guarded.
-                ed_VlTotal_Liquido_Item.Text = (CType(TbOrcamentosItens.Fields("VL_TOTAL").Value, Decimal) - CType(TbOrcamentosItens.Fields("VL_DESCONTO").Value, Decimal))
+                ' The net value is total minus discount, so 200 - 15 gives 185. A NULL discount
+                ' counts as zero.
+                ed_VlTotal_Liquido_Item.Text = (CType(TbOrcamentosItens.Fields("VL_TOTAL").Value, Decimal) - If(IsDBNull(TbOrcamentosItens.Fields("VL_DESCONTO").Value), 0D, CType(TbOrcamentosItens.Fields("VL_DESCONTO").Value, Decimal)))
 
                 Formata_Campos()
 
