@@ -52,9 +52,10 @@ Partial Public Class frm_Pedidos_Balcao
                     End Try
                 Loop : Comando = String.Empty
 
-                ' Only the first row returned is examined. Any other invoices matched by the query
-                ' are ignored.
-                If .RecordCount > 0 Then
+                ' Rows are examined in order until one of them sets the label. Rows matched only
+                ' by substring leave it blank and the next row is checked.
+                lbl_Nota_Fiscal.Text = ""
+                Do While Not .EOF AndAlso lbl_Nota_Fiscal.Text = ""
                     If Not IsDBNull(.Fields("CD_PEDIDOS_IMPORTADOS").Value) Then
                         ' CD_PEDIDOS_IMPORTADOS holds order codes separated by semicolons. The
                         ' LIKE filter also matches substrings, so only an exact token sets the
@@ -72,9 +73,8 @@ Partial Public Class frm_Pedidos_Balcao
                     Else
                         lbl_Nota_Fiscal.Text = ""
                     End If
-                Else
-                    lbl_Nota_Fiscal.Text = ""
-                End If
+                    .MoveNext()
+                Loop
 
                 .Close()
             End With : TbNota = Nothing
@@ -147,8 +147,8 @@ Partial Public Class frm_Pedidos_Balcao
         ' Each check only marks its field on the ErrorProvider. All checks run, so every invalid
         ' field is flagged before they are counted together.
         If Not IsNumeric(txt_Produto.Text) Then Call Provider_Erro(frm_Principal.ErrorProvider, txt_Produto, "Código do Produto é Obrigatório.", ErrorIconAlignment.MiddleLeft)
-        If CDbl(txt_VlUnitario.Text) <= 0 Then Call Provider_Erro(frm_Principal.ErrorProvider, txt_VlUnitario, "O Valor Unitário deve ser Maior que Zero.", ErrorIconAlignment.MiddleLeft)
-        If CDbl(txt_NrQuantidade.Text) <= 0 Then Call Provider_Erro(frm_Principal.ErrorProvider, txt_NrQuantidade, "A Quantidade deve ser Maior que Zero.", ErrorIconAlignment.MiddleLeft)
+        If Not IsNumeric(txt_VlUnitario.Text) OrElse CDbl(txt_VlUnitario.Text) <= 0 Then Call Provider_Erro(frm_Principal.ErrorProvider, txt_VlUnitario, "O Valor Unitário deve ser Maior que Zero.", ErrorIconAlignment.MiddleLeft)
+        If Not IsNumeric(txt_NrQuantidade.Text) OrElse CDbl(txt_NrQuantidade.Text) <= 0 Then Call Provider_Erro(frm_Principal.ErrorProvider, txt_NrQuantidade, "A Quantidade deve ser Maior que Zero.", ErrorIconAlignment.MiddleLeft)
         If Not IsNumeric(txt_Vendedor.Text) Then Call Provider_Erro(frm_Principal.ErrorProvider, txt_Vendedor, "Código do Vendedor é Obrigatório.", ErrorIconAlignment.MiddleLeft)
         If txt_Motivo_VlUnitario.Visible = True Then
             If Trim(txt_Motivo_VlUnitario.Text) = "" Then Call Provider_Erro(frm_Principal.ErrorProvider, txt_Motivo_VlUnitario, "Motivo do Valor Unitário Abaixo do Valor Mínimo é Obrigatório.", ErrorIconAlignment.MiddleLeft)
