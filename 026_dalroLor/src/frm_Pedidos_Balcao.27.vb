@@ -69,6 +69,8 @@ Partial Public Class frm_Pedidos_Balcao
 
     Private Sub txt_Produto_Validating(sender As Object, e As CancelEventArgs) Handles txt_Produto.Validating
 
+        Dim _rs_Materiais As ADODB.Recordset = Nothing
+
         Try
 
             If txt_Cliente.Text.Trim.Equals("") Then
@@ -135,8 +137,6 @@ Partial Public Class frm_Pedidos_Balcao
                                              "AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '{0}' OR CD_FILIAL_MATERIAL LIKE '%;{1}' OR CD_FILIAL_MATERIAL LIKE '{2};%' OR CD_FILIAL_MATERIAL LIKE '%;{2};%')",
                                              Codigo_Filial, Codigo_Filial, Codigo_Filial)
 
-                Dim _rs_Materiais As ADODB.Recordset = Nothing
-
                 Try
 
                     _rs_Materiais = ObterProduto(sql_Materiais, txt_Produto.Text, True, False)
@@ -168,7 +168,13 @@ Partial Public Class frm_Pedidos_Balcao
 
                     End With
 
-                    If Not Get_Produto_Autorizado(txt_Cliente.Text, txt_Produto.Text, txt_Produto, Me) Then Exit Sub
+                    If Not Get_Produto_Autorizado(txt_Cliente.Text, txt_Produto.Text, txt_Produto, Me) Then
+
+                        rs_Produto.Close()
+
+                        Exit Sub
+
+                    End If
 
                     If Not Get_Entidade_Especifica(rs_Produto.Fields("CD_MATERIAL").Value, txt_Cliente.Text) Then
 
@@ -207,7 +213,7 @@ Partial Public Class frm_Pedidos_Balcao
                     End If
 
 
-                    lbl_Produto.Text = lbl_Produto.Text & "  Vl. Venda Dois: " & Format(CDbl(rs_Produto.Fields("VL_VENDA_DOIS").Value), "#,#######0.0000000")
+                    lbl_Produto.Text = lbl_Produto.Text & "  Vl. Venda Dois: " & If(IsNumeric(rs_Produto.Fields("VL_VENDA_DOIS").Value), Format(CDbl(rs_Produto.Fields("VL_VENDA_DOIS").Value), "#,#######0.0000000"), "")
 
                     lbl_Estoque.Text = "Vl. Mínimo Venda: " & If(IsNumeric(rs_Produto.Fields("VL_MINIMO_VENDA").Value), Format(CDbl(rs_Produto.Fields("VL_MINIMO_VENDA").Value), "#,######0.00000"), "")
 
@@ -285,7 +291,7 @@ Partial Public Class frm_Pedidos_Balcao
 
                     lbl_Produto.Text = lbl_Produto.Text & "  Estoque Atual: " & Format(CDbl(NR_ESTOQUE_DISPONIVEL), "Standard")
 
-                    lbl_Estoque.Text = "Vl. Custo Gerencial: " & Format(CDbl(rs_Produto.Fields("VL_CUSTO_GERENCIAL").Value), "#,######0.00000")
+                    lbl_Estoque.Text = "Vl. Custo Gerencial: " & If(IsNumeric(rs_Produto.Fields("VL_CUSTO_GERENCIAL").Value), Format(CDbl(rs_Produto.Fields("VL_CUSTO_GERENCIAL").Value), "#,######0.00000"), "")
 
                     If X_Exibir_Dados_Estoque Then
 
@@ -449,6 +455,7 @@ Partial Public Class frm_Pedidos_Balcao
 
 
         Catch ex As Exception
+            Fechar_Recordset(_rs_Materiais)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
 
