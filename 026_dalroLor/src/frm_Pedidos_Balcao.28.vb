@@ -45,7 +45,7 @@ Partial Public Class frm_Pedidos_Balcao
 
             Get_Tabela_Preco()
 
-            Dim X_Venda_Esperado As Decimal = retornarValorConsulta(Of Integer)(String.Format("SELECT VL_VENDA FROM TBL_MATERIAIS WHERE CD_MATERIAL = {0}", Val(txt_Produto.Text)), 0)
+            Dim X_Venda_Esperado As Decimal = retornarValorConsulta(Of Decimal)(String.Format("SELECT VL_VENDA FROM TBL_MATERIAIS WHERE CD_MATERIAL = {0}", Val(txt_Produto.Text)), 0)
             Dim X_Cotacao As Decimal = retornarValorConsulta(Of Decimal)(String.Format("SELECT TOP 1 VL_COTACAO FROM TBL_FINANCEIRO_MOEDAS_COTACAO WHERE VL_COTACAO > 0 AND CD_MOEDA = {0} ORDER BY DT_COTACAO DESC", Val(txt_Moeda.Text)), 1)
 
             If IsNumeric(txt_Tabela_Preco.Text) Then
@@ -170,9 +170,9 @@ Partial Public Class frm_Pedidos_Balcao
 
             If txt_Produto.Text <> "" And txt_Codigo.Text <> "" Then
                 txt_ValorUnitarioSt.Text = ObterValorUnitarioSt() : AtualizarValorUnitarioSt()
+            Else
+                txt_ValorUnitarioSt.Text = 0
             End If
-
-            txt_ValorUnitarioSt.Text = 0
         Catch excecao As Exception
             Trata_Erros(excecao.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name)
         End Try
