@@ -126,15 +126,15 @@ Public Class ValorUnitarioSt
     End Function
 
     Private Function ObterValorUnitarioStPedido(codigoPedido As Integer, codigoProduto As Integer) As Decimal
-        Return retornarValorConsulta(Of Integer)($"SELECT VL_UNITARIO_ST FROM TBL_PEDIDOS_ITENS WHERE CD_PEDIDO = {codigoPedido} AND CD_MATERIAL = {codigoProduto}", 0, False)
+        Return retornarValorConsulta(Of Decimal)($"SELECT VL_UNITARIO_ST FROM TBL_PEDIDOS_ITENS WHERE CD_PEDIDO = {codigoPedido} AND CD_MATERIAL = {codigoProduto}", 0, False)
     End Function
 
     Private Function ObterValorUnitarioStOrcamento(codigoOrcamento As Integer, codigoProduto As Integer) As Decimal
-        Return retornarValorConsulta(Of Integer)($"SELECT VL_UNITARIO_ST FROM TBL_ORCAMENTOS_ITENS WHERE CD_ORCAMENTO = {codigoOrcamento} AND CD_MATERIAL = {codigoProduto}", 0, False)
+        Return retornarValorConsulta(Of Decimal)($"SELECT VL_UNITARIO_ST FROM TBL_ORCAMENTOS_ITENS WHERE CD_ORCAMENTO = {codigoOrcamento} AND CD_MATERIAL = {codigoProduto}", 0, False)
     End Function
 
     Private Function ObterValorUnitarioStNotaFaturamento(codigoNota As Integer, codigoProduto As Integer) As Decimal
-        Return retornarValorConsulta(Of Integer)($"SELECT VL_UNITARIO_ST FROM TBL_NOTAS_FATURAMENTO_ITENS WHERE CD_ORCAMENTO = {codigoNota} AND CD_MATERIAL = {codigoProduto}", 0, False)
+        Return retornarValorConsulta(Of Decimal)($"SELECT VL_UNITARIO_ST FROM TBL_NOTAS_FATURAMENTO_ITENS WHERE CD_ORCAMENTO = {codigoNota} AND CD_MATERIAL = {codigoProduto}", 0, False)
     End Function
 
     Private Sub AtualizarValorUnitarioSt(CamposCalculo As CamposCalculoValorUnitarioSt, txtValorUnitario As TextBox, lblValorUnitarioSt As Label, ByRef ValidarValorUnitario As Action, ByRef txtValorUnitarioSt As TextBox, prFcpSt As Decimal, prFcp As Decimal, codigoNatureza As Integer, codigoProduto As Integer)
