@@ -25,7 +25,7 @@ Partial Public Module Funcoes
     ''' </summary>
     Public Function Get_Filtro_Entidade_Filial(ByVal Formulario As Form) As String
         Return " AND (DS_FILIAL_ENTIDADE IS NULL OR DS_FILIAL_ENTIDADE = '' OR DS_FILIAL_ENTIDADE = '" & Codigo_Filial &
-               "' OR DS_FILIAL_ENTIDADE LIKE '%;" & Codigo_Filial & "%' OR DS_FILIAL_ENTIDADE LIKE '%" & Codigo_Filial & ";%')"
+               "' OR DS_FILIAL_ENTIDADE LIKE '%;" & Codigo_Filial & "' OR DS_FILIAL_ENTIDADE LIKE '" & Codigo_Filial & ";%' OR DS_FILIAL_ENTIDADE LIKE '%;" & Codigo_Filial & ";%')"
     End Function
 
     ''' <summary>
