@@ -106,7 +106,9 @@ Partial Public Class frm_Pedidos_Rapido
                         rst_Produtos.MoveNext()
                     Loop
                 Else
+                    rst_Produtos.Close()
                     Transacao_Cancelar(Me)
+                    MsgBox("Atenção! Pedido sem Itens para Gerar Ordem de Produção.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                     Exit Sub
                 End If
 
@@ -232,7 +234,7 @@ Partial Public Class frm_Pedidos_Rapido
                                 frm_Principal.st_Status.Text = "Aguarde... Atualizando Valor Custo Produção."
                                 System.Windows.Forms.Application.DoEvents()
 
-                                ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_ORDEM_PRODUCAO_PRODUTO_PRODUZIDO SET VL_TOTAL_CUSTO_CONSUMO = " & Replace(CDbl(rst_Custo_Produto_Produzido.Fields("VL_CUSTO_TOTAL_QUANTIDADE_APONTADA").Value), ",", ".") & ", VL_UNITARIO_CUSTO_CONSUMO = " & Replace(CDbl(rst_Custo_Produto_Produzido.Fields("VL_CUSTO_TOTAL_QUANTIDADE_APONTADA").Value) / CDbl(rst_Custo_Produto_Produzido.Fields("NR_QUANTIDADE_APONTADA").Value), ",", ".") & " WHERE CD_ENTRADA = " & Codigo_OP & " AND CD_ITEM = " & rst_Custo_Produto_Produzido.Fields("CD_ITEM_PRODUZIDO").Value)
+                                ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_ORDEM_PRODUCAO_PRODUTO_PRODUZIDO SET VL_TOTAL_CUSTO_CONSUMO = " & Replace(CDbl(rst_Custo_Produto_Produzido.Fields("VL_CUSTO_TOTAL_QUANTIDADE_APONTADA").Value), ",", ".") & ", VL_UNITARIO_CUSTO_CONSUMO = " & Replace(If(CDbl(rst_Custo_Produto_Produzido.Fields("NR_QUANTIDADE_APONTADA").Value) <> 0, CDbl(rst_Custo_Produto_Produzido.Fields("VL_CUSTO_TOTAL_QUANTIDADE_APONTADA").Value) / CDbl(rst_Custo_Produto_Produzido.Fields("NR_QUANTIDADE_APONTADA").Value), 0.0), ",", ".") & " WHERE CD_ENTRADA = " & Codigo_OP & " AND CD_ITEM = " & rst_Custo_Produto_Produzido.Fields("CD_ITEM_PRODUZIDO").Value)
 
                                 frm_Principal.st_Status.Text = "Aguarde... Atualizando Valor Custo Unitário Produção."
                                 System.Windows.Forms.Application.DoEvents()
