@@ -41,6 +41,7 @@ Partial Public Class frm_Pedidos_Rapido
                         ' the field is no longer numeric.
                         e.Cancel = True
                         txt_Transportador.Focus()
+                        .Close()
                         Exit Sub
                     End If
                     ' A code that exists but has X_ATIVO false is still rejected.
@@ -48,6 +49,7 @@ Partial Public Class frm_Pedidos_Rapido
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Transportador, "Transportador não está ativo", ErrorIconAlignment.MiddleLeft)
                         txt_Transportador.Focus()
                         e.Cancel = True
+                        .Close()
                         Exit Sub
                     End If
                     lbl_Transportador.Text = .Fields("DS_ENTIDADE").Value
@@ -139,12 +141,14 @@ Partial Public Class frm_Pedidos_Rapido
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Transportador_Redespacho, "Nenhum Transportador com este Código", ErrorIconAlignment.MiddleLeft)
                         txt_Transportador_Redespacho.Focus()
                         e.Cancel = True
+                        .Close()
                         Exit Sub
                     End If
                     If .Fields("X_ATIVO").Value = False Then
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Transportador_Redespacho, "Transportador não está ativo", ErrorIconAlignment.MiddleLeft)
                         txt_Transportador_Redespacho.Focus()
                         e.Cancel = True
+                        .Close()
                         Exit Sub
                     End If
                     lbl_Transportador_Redespacho.Text = .Fields("DS_ENTIDADE").Value
