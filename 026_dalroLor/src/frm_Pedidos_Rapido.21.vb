@@ -312,12 +312,11 @@ Partial Public Class frm_Pedidos_Rapido
                         lbl_Produto.Text = .Fields("DS_MATERIAL").Value
                     End If
 
-                    ' CType on a NULL raises an error, so VL_VENDA_DOIS, VL_CUSTO_GERENCIAL and
-                    ' VL_MINIMO_VENDA must be non-NULL. Otherwise the rest of the load is
-                    ' abandoned into the Catch.
-                    lbl_VlGerencial.Text = "Vl. Venda Dois: " & Format(CType(.Fields("VL_VENDA_DOIS").Value, Double), "#,#######0.0000000")
-                    lbl_VlGerencial.Text += "  Vl. Custo Gerencial: " & Format(CType(.Fields("VL_CUSTO_GERENCIAL").Value, Double), "#,#####0.00000")
-                    lbl_VlGerencial.Text += "  Vl. Mínimo Venda: " & Format(CType(.Fields("VL_MINIMO_VENDA").Value, Double), "#,######0.00000")
+                    ' A NULL in VL_VENDA_DOIS, VL_CUSTO_GERENCIAL or VL_MINIMO_VENDA shows an empty
+                    ' value after its caption.
+                    lbl_VlGerencial.Text = "Vl. Venda Dois: " & If(IsNumeric(.Fields("VL_VENDA_DOIS").Value), Format(CDbl(.Fields("VL_VENDA_DOIS").Value), "#,#######0.0000000"), "")
+                    lbl_VlGerencial.Text += "  Vl. Custo Gerencial: " & If(IsNumeric(.Fields("VL_CUSTO_GERENCIAL").Value), Format(CDbl(.Fields("VL_CUSTO_GERENCIAL").Value), "#,#####0.00000"), "")
+                    lbl_VlGerencial.Text += "  Vl. Mínimo Venda: " & If(IsNumeric(.Fields("VL_MINIMO_VENDA").Value), Format(CDbl(.Fields("VL_MINIMO_VENDA").Value), "#,######0.00000"), "")
 
                     If IsNumeric(.Fields("VL_DESCONTO").Value) Then
                         txt_VlDesconto_Produto.Text = .Fields("VL_DESCONTO").Value
