@@ -192,6 +192,8 @@ Partial Public Class frm_Pedidos_Rapido
 
                                     lbl_Vendedor.Text = .Fields("DS_ENTIDADE").Value
 
+                                Else
+                                    lbl_Vendedor.Text = ""
                                 End If
                                 .Close()
                                 rst_Vend = Nothing
