@@ -214,13 +214,13 @@ Partial Public Class frm_Pedidos_Rapido
         End Try
     End Sub
     Private Sub Atualiza_Vendedor_Item()
+        Dim Rst As New ADODB.Recordset
         Try
             ' Both the order code and the salesperson code must be numeric, or nothing is changed.
             If Not IsNumeric(lbl_Cod.Text) Then Exit Sub
             If Not IsNumeric(txt_Vendedor.Text) Then Exit Sub
             frm_Principal.st_Status.Text = "Aguarde... Buscando Vendedor dos Produtos."
             Application.DoEvents()
-            Dim Rst As New ADODB.Recordset
             Dim SQL As String = ""
             With Rst
                 .ActiveConnection = CnBanco
@@ -250,6 +250,8 @@ Partial Public Class frm_Pedidos_Rapido
             Rst = Nothing
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            Fechar_Recordset(Rst)
         End Try
     End Sub
 
