@@ -163,17 +163,20 @@ Partial Public Class frm_Pedidos_Rapido
                 End With
 
                 Sql = "SELECT DS_TIPO_EMBALAGEM FROM DBO.SEL_TIPO_EMBALAGEM WHERE CD_TIPO_EMBALAGEM = " & txt_Tipo_Embalagem.Text
-                Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbBusca, Sql)
-                Sql = String.Empty
+                Try
+                    Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbBusca, Sql)
+                    Sql = String.Empty
 
-                If TbBusca.RecordCount = 0 Then
-                    Call Provider_Erro(frm_Principal.ErrorProvider, txt_Tipo_Embalagem, "Nenhum Registro Encontrado com este Código.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
-                    e.Cancel = True
-                Else
-                    lbl_Tipo_Embalagem.Text = TbBusca.Fields("DS_TIPO_EMBALAGEM").Value
-                    Call Provider_Erro(frm_Principal.ErrorProvider, txt_Tipo_Embalagem, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
-                End If
-                TbBusca.Close()
+                    If TbBusca.RecordCount = 0 Then
+                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Tipo_Embalagem, "Nenhum Registro Encontrado com este Código.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
+                        e.Cancel = True
+                    Else
+                        lbl_Tipo_Embalagem.Text = TbBusca.Fields("DS_TIPO_EMBALAGEM").Value
+                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Tipo_Embalagem, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
+                    End If
+                Finally
+                    Fechar_Recordset(TbBusca)
+                End Try
                 TbBusca = Nothing
             Else
 
