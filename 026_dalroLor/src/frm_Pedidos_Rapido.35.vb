@@ -63,6 +63,7 @@ Partial Public Class frm_Pedidos_Rapido
                     e.Cancel = True
                 Else
                     lbl_Almoxarifado.Text = RsTemp.Fields("DS_ALMOXARIFADO").Value
+                    RsTemp.Close()
 
                     ' The stock check runs only when the product box is numeric and
                     ' X_Valida_Estoque is set. txt_CME, txt_NrQuantidade and txt_Codigo must then
@@ -84,7 +85,7 @@ Partial Public Class frm_Pedidos_Rapido
                     Provider_Erro(frm_Principal.ErrorProvider, txt_Almoxarifado, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                 End If
 
-                RsTemp.Close()
+                Fechar_Recordset(RsTemp)
                 RsTemp = Nothing
             Else
                 lbl_Almoxarifado.Text = ""
