@@ -218,8 +218,10 @@ Partial Public Class frm_Outras_Notas_Dinamico
                         frm_Principal.st_Status.Text = "Aguarde... Atualizando Observações Venda Ordem."
                         System.Windows.Forms.Application.DoEvents()
 
+                        ' This note's remarks get the text appended after a single space, or the text
+                        ' alone when they are empty, whatever the linked invoice's remarks hold.
                         If IsDBNull(.Fields("DS_OBS").Value) Then
-                            ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_EMITIDAS SET DS_OBS = '" & Replace(Ds_Entidade, "'", "''") &
+                            ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_EMITIDAS SET DS_OBS = ISNULL(DS_OBS + ' ', '') + '" & Replace(Ds_Entidade, "'", "''") &
                                                       "'           WHERE (CD_NOTA = " & Cod_Lancamento_NF & ")")
                         Else
                             ' ISNULL keeps the concatenation from producing NULL when the stored
