@@ -72,6 +72,7 @@ Partial Public Class frm_Outras_Notas_Dinamico
                         End If
 
                         If X_Pode_Gravar = True Then
+                            .Close()
                             Cursor.Current = Cursors.Default
 
                             Exit Sub
@@ -80,6 +81,7 @@ Partial Public Class frm_Outras_Notas_Dinamico
                         ' Each missing FTP setting stops here with a message, before any file is
                         ' generated or read.
                         If IsDBNull(.Fields("DS_ENDERECO_FTP_NFE").Value) = True Then
+                            .Close()
                             MsgBox("Endereço FTP para Gravar Arquivos NF-e não está Configurado para a Filial Atual!" & vbNewLine &
                                    "Não é Possível Gravar/Disponibilizar o XML NF-e OnLine." & vbNewLine &
                                    "Verifique o Cadastro da Filial.",
@@ -92,6 +94,7 @@ Partial Public Class frm_Outras_Notas_Dinamico
                         End If
 
                         If IsDBNull(.Fields("DS_USUARIO_FTP").Value) = True Then
+                            .Close()
                             MsgBox("Usuário FTP para Gravar Arquivos NF-e não está Configurado para a Filial Atual!" & vbNewLine &
                                    "Não é Possível Gravar/Disponibilizar o XML NF-e OnLine." & vbNewLine &
                                    "Verifique o Cadastro da Filial.",
@@ -104,6 +107,7 @@ Partial Public Class frm_Outras_Notas_Dinamico
                         End If
 
                         If IsDBNull(.Fields("DS_SENHA_FTP").Value) = True Then
+                            .Close()
                             MsgBox("Senha FTP para Gravar Arquivos NF-e não está Configurado para a Filial Atual!" & vbNewLine &
                                    "Não é Possível Gravar/Disponibilizar o XML NF-e OnLine." & vbNewLine &
                                    "Verifique o Cadastro da Filial.",
@@ -177,7 +181,7 @@ Partial Public Class frm_Outras_Notas_Dinamico
                         req.Credentials = New NetworkCredential(USUARIO_FTP, SENHA_FTP)
 
                         Dim bs As Byte() = File.ReadAllBytes(ARQUIVO_ORIGEM)
-                        Dim ftpStreamt As Stream
+                        Dim ftpStreamt As Stream = Nothing
 
                         Try
                             ftpStreamt = req.GetRequestStream()
@@ -203,7 +207,10 @@ Partial Public Class frm_Outras_Notas_Dinamico
                                        My.Application.Info.Title)
                             End If
 
+                            .Close()
                             Exit Sub
+                        Finally
+                            If ftpStreamt IsNot Nothing Then ftpStreamt.Dispose()
                         End Try
 
                         frm_Principal.st_Status.Text = "Aguarde... Atualizando Status de Envio XML/NF-e OnLine."
