@@ -42,6 +42,7 @@ Partial Public Class frm_Outras_Notas_Itens
                 lbl_VlUnitario_Convertido.Visible = False
                 Nr_Fator_Conversao = 0
                 rConv.Close()
+                st_Status.Text = "Pronto."
                 Exit Sub
             End If
             rConv.Close()
@@ -295,6 +296,7 @@ Partial Public Class frm_Outras_Notas_Itens
                     lbl_CME.Text = rDados.Fields("DS_CME").Value
                 End If
             End If
+            rDados.Close()
             rDados = Nothing
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
