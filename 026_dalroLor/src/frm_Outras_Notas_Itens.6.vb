@@ -205,7 +205,7 @@ Partial Public Class frm_Outras_Notas_Itens
                     frm_Principal.st_Status.Text = "Aguarde... Verificando Unidade de Conversão."
                     Application.DoEvents()
 
-                    Dim Unidade_Estoque As String = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, txt_Unidade_Conversao.Text, "CD_UNIDADE", "TBL_MATERIAIS", "CD_MATERIAL = " & CLng(txt_Produto.Text))
+                    Dim Unidade_Estoque As String = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "CD_UNIDADE", "TBL_MATERIAIS", "CD_MATERIAL = " & CLng(txt_Produto.Text))
 
                     ' The conversion unit must differ from the unit in the product's own record.
                     If Unidade_Estoque = txt_Unidade_Conversao.Text Then
@@ -599,6 +599,8 @@ Partial Public Class frm_Outras_Notas_Itens
             ' reported.
             If TbNotaEmitidaItens.State = 1 AndAlso Not TbNotaEmitidaItens.BOF AndAlso Not TbNotaEmitidaItens.EOF Then TbNotaEmitidaItens.CancelUpdate()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
+        Finally
+            Fechar_Recordset(TbNotaEmitidaItens)
         End Try
     End Sub
 
