@@ -521,10 +521,9 @@ Public Class frm_Outras_Notas_Itens_Dados_Adicionais
                     End If
 
                     If (IsDBNull(.Fields("NR_ITEM_ORDEM_COMPRA").Value) = False) Then
-                        ' When an order item is stored, the box shows what
-                        ' BuscarMaterialFornecedor returns for the parent screen's entity and
-                        ' product, not the stored NR_ITEM_ORDEM_COMPRA value.
-                        txt_Cod_Item_OC.Text = BuscarMaterialFornecedor(frm_Outras_Notas_Itens.ed_Entidade.Text, frm_Outras_Notas_Itens.txt_Produto.Text, True)
+                        ' When an order item is stored, the box shows the stored
+                        ' NR_ITEM_ORDEM_COMPRA value.
+                        txt_Cod_Item_OC.Text = .Fields("NR_ITEM_ORDEM_COMPRA").Value
                     End If
 
                     frm_Principal.st_Status.Text = "Aguarde... Atualizando Relacionamentos."
@@ -543,9 +542,10 @@ Public Class frm_Outras_Notas_Itens_Dados_Adicionais
 
                     Call Loading_Fim(False)
 
-                    ' Close returns and the routine goes on, so the header load and
-                    ' Controla_Botoes(3) below still run.
+                    ' The routine stops once the form is closed, so the header load and
+                    ' Controla_Botoes(3) below do not run.
                     Me.Close()
+                    Exit Sub
                 End If
             End With
 
