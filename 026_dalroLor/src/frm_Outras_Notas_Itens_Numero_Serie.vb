@@ -347,7 +347,7 @@ Public Class frm_Outras_Notas_Itens_Numero_Serie
             ' The limit applies only to new serials. For example, with an item quantity of 5 and 5
             ' rows in the grid, a sixth serial is refused, but editing an existing one is still
             ' allowed.
-            If dgv_Detalhamento.RowCount = frm_Outras_Notas_Itens.txt_NrQuantidade.Text AndAlso
+            If dgv_Detalhamento.RowCount >= frm_Outras_Notas_Itens.txt_NrQuantidade.Text AndAlso
                 Not IsNumeric(lbl_Item.Text) Then
 
                 MsgBox("QUANTIDADE DE SÉRIE ULTRAPASSOU A QUANTIDADE DE PRODUTOS!" + vbNewLine + vbNewLine +
@@ -375,7 +375,7 @@ Public Class frm_Outras_Notas_Itens_Numero_Serie
                 If Busca_Count($"TBL_NOTAS_EMITIDAS_ITENS_NUMEROS_SERIE AS SERIE INNER JOIN TBL_NOTAS_EMITIDAS AS CABECALHO ON SERIE.CD_NOTA = CABECALHO.CD_NOTA",
                     $"SERIE.DS_NR_SERIE = '{serieSql}' AND CABECALHO.CD_STATUS = 2") > 0 OrElse
                    Busca_Count($"TBL_NOTAS_EMITIDAS_ITENS_NUMEROS_SERIE AS SERIE INNER JOIN TBL_NOTAS_EMITIDAS AS CABECALHO ON SERIE.CD_NOTA = CABECALHO.CD_NOTA",
-                    $"SERIE.DS_NR_SERIE = '{serieSql}' AND CABECALHO.CD_NOTA = {CLng(frm_Outras_Notas_Itens.ed_Nota.Text)}") > 0 OrElse
+                    $"SERIE.DS_NR_SERIE = '{serieSql}' AND CABECALHO.CD_NOTA = {CLng(frm_Outras_Notas_Itens.ed_Nota.Text)}" & If(IsNumeric(lbl_ID.Text), " AND SERIE.CD_ID <> " & CLng(lbl_ID.Text), "")) > 0 OrElse
                    Busca_Count("TBL_MATERIAIS_KARDEX_ARMAMENTO_SERIE", $"NR_SERIE = '{serieSql}'") > 0 Then
 
                     MsgBox("JÁ EXISTE UMA SÉRIE INFORMADA COM O VALOR ATUAL!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
@@ -412,6 +412,7 @@ Public Class frm_Outras_Notas_Itens_Numero_Serie
                 If Not IsNumeric(lbl_Item.Text) Then
                     .AddNew()
                     .Fields("CD_USUARIO").Value = Codigo_Usuario
+                    .Fields("CD_ITEM_NF").Value = frm_Outras_Notas_Itens.ed_Item.Text
 
                     lbl_Item.Text = Busca_MaxItem("CD_ITEM", "TBL_NOTAS_EMITIDAS_ITENS_NUMEROS_SERIE", "(CD_NOTA = " & CLng(frm_Outras_Notas_Itens.ed_Nota.Text) &
                                                   ") AND (CD_ITEM_NF = " & CLng(frm_Outras_Notas_Itens.ed_Item.Text) & ")")
@@ -422,7 +423,6 @@ Public Class frm_Outras_Notas_Itens_Numero_Serie
                 .Fields("CD_NOTA").Value = frm_Outras_Notas_Itens.ed_Nota.Text
                 .Fields("CD_USUARIOAT").Value = Codigo_Usuario
                 .Fields("CD_ITEM").Value = lbl_Item.Text
-                .Fields("CD_ITEM_NF").Value = frm_Outras_Notas_Itens.ed_Item.Text
                 .Fields("CD_MATERIAL").Value = frm_Outras_Notas_Itens.txt_Produto.Text
                 .Fields("DS_MATERIAL").Value = frm_Outras_Notas_Itens.lbl_Produto.Text
                 .Fields("DS_UNIDADE").Value = frm_Outras_Notas_Itens.lbl_Unidade.Text.Trim
@@ -489,7 +489,8 @@ Public Class frm_Outras_Notas_Itens_Numero_Serie
                 End If
 
                 Dim sql = "SELECT * FROM DBO.SEL_NOTAS_EMITIDAS_ITENS_NUMEROS_SERIE WHERE (CD_NOTA = " & CLng(frm_Outras_Notas_Itens.ed_Nota.Text) & ") AND (CD_ITEM = " &
-                 CLng(Codigo_Pesquisado) & ") AND (CD_ITEM_NF = " & CLng(frm_Outras_Notas_Itens.ed_Item.Text) & ")"
+                 CLng(Codigo_Pesquisado) & ") AND ((CD_ITEM_NF = " & CLng(frm_Outras_Notas_Itens.ed_Item.Text) & ") OR (CD_ITEM_NF IN (SELECT CD_ITEM_ORIGEM FROM DBO.TBL_NOTAS_EMITIDAS_DOCUMENTOS_IMPORTADOS WHERE (CD_NOTA = " &
+                 CLng(frm_Outras_Notas_Itens.ed_Nota.Text) & ") AND (CD_ITEM = " & CLng(frm_Outras_Notas_Itens.ed_Item.Text) & "))))"
                 ' A pessimistic cursor is left open on purpose, so that Gravar updates this row.
                 .Open(sql, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockPessimistic)
 
@@ -678,6 +679,7 @@ Public Class frm_Outras_Notas_Itens_Numero_Serie
 
             If dgv_Detalhamento.RowCount = 0 Then
                 st_Status.Text = "Nenhum Registro Localizado."
+                labelQuantidadeTotalNrSeries.Text = 0
             Else
                 ' Binding selects row 0 by default, so it is cleared before Linha_Atual is
                 ' selected. Linha_Atual must be below the new row count.
@@ -686,7 +688,7 @@ Public Class frm_Outras_Notas_Itens_Numero_Serie
                     dgv_Detalhamento.Rows(Linha_Atual).Selected = True
                 End If
 
-                ' The total is only refreshed when the grid has rows.
+                ' The total is refreshed here, and set to 0 above when the grid is empty.
                 labelQuantidadeTotalNrSeries.Text = dgv_Detalhamento.RowCount
             End If
 
@@ -872,9 +874,10 @@ Public Class frm_Outras_Notas_Itens_Numero_Serie
 
             If ds.Tables.Count > 0 Then
                 If ds.Tables(0).Rows.Count > 0 Then
-                    ' A NULL setting becomes an empty string, which does not convert to Boolean.
-                    ' The exception then skips Novo(0) and the context lookup below.
-                    X_Gravar_Serie_ao_Digitar = ds.Tables(0).Rows(0).Item("X_GRAVAR_SERIE_AO_DIGITAR").ToString
+                    ' A NULL setting keeps the default value False.
+                    If Not IsDBNull(ds.Tables(0).Rows(0).Item("X_GRAVAR_SERIE_AO_DIGITAR")) Then
+                        X_Gravar_Serie_ao_Digitar = ds.Tables(0).Rows(0).Item("X_GRAVAR_SERIE_AO_DIGITAR").ToString
+                    End If
                 End If
             End If
 
