@@ -299,7 +299,7 @@ Partial Public Class frm_Outras_Notas
 
                             ' This UPDATE and the one below write to this note (CD_NOTA), not to
                             ' the sale invoice the data was just read from.
-                            ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_EMITIDAS SET DS_OBS = '" & Texto.Trim.Replace("'", "''") & "'   " &
+                            ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_EMITIDAS SET DS_OBS = ISNULL(DS_OBS + ' ', '') + '" & Texto.Trim.Replace("'", "''") & "'   " &
                                                       "        WHERE (CD_NOTA = " & lbl_Cod.Text & ")")
                         Else
 
