@@ -157,9 +157,7 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
                             If Not IsDBNull(linhaGrid.Cells!NR_CHAVE_NFE.Value) Then senf = linhaGrid.Cells!NR_CHAVE_NFE.Value
 
                             If linhaGrid.Cells!CD_STATUS_NFE_RETORNO.Value = 100 Then
-                                If MsgBox("Deseja Imprimir a Danfe?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.No Then
-                                    Return True
-                                Else
+                                If MsgBox("Deseja Imprimir a Danfe?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then
                                     Relatorio_Danfe(senf, linhaGrid.Cells!NR_DOCUMENTO.Value, linhaGrid.Cells!CD_LANCAMENTO.Value)
                                 End If
                             End If
