@@ -21,6 +21,8 @@ Partial Public Class frm_Notas_Faturamento_Itens
             If Rst.RecordCount > 0 Then
                 If Not IsDBNull(Rst.Fields("NR_FCI").Value) Then
                     txt_NrFCI.Text = Rst.Fields("NR_FCI").Value
+                Else
+                    txt_NrFCI.Text = ""
                 End If
             Else
                 txt_NrFCI.Text = ""
