@@ -405,6 +405,7 @@ Public Class frm_Notas_Faturamento_Itens_Dados_Adicionais
                     MsgBox("Nenhum Registro Localizado!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                     Call Loading_Fim(False)
                     Me.Close()
+                    Exit Sub
                 End If
 
             End With
