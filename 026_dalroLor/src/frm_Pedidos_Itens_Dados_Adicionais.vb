@@ -445,6 +445,7 @@ Public Class frm_Pedidos_Itens_Dados_Adicionais
                     MsgBox("Nenhum Registro Localizado!", vbExclamation, My.Application.Info.Title)
                     Loading_Fim(False)
                     Me.Close()
+                    Exit Sub
                 End If
 
             End With
