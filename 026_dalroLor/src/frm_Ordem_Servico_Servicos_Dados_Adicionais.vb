@@ -498,6 +498,7 @@ Public Class frm_Ordem_Servico_Servicos_Dados_Adicionais
                     MsgBox("Nenhum Registro Localizado!", vbExclamation, My.Application.Info.Title)
                     Call Loading_Fim(False)
                     Me.Close()
+                    Exit Sub
                 End If
             End With
 
