@@ -538,6 +538,7 @@ Public Class frm_Notas_Faturamento_Itens_Exportacao_Draw
             ' invoice level replaces the NR_CHNFE just loaded from this entry.
             Carrega_Dados_Cabecalho()
 
+            Loading_Fim(False)
             Controla_Botoes(4)
             Formata_Campos()
 
