@@ -708,7 +708,7 @@ Public Class frm_NotaFiscal_Entrada_Itens_Numero_Serie
             If Ds_Pesquisa.Tables.Count > 0 Then
                 If Ds_Pesquisa.Tables(0).Rows.Count > 0 Then
                     ' The setting stays False when the defaults table has no row.
-                    X_Gravar_Serie_ao_Digitar = CBool(Ds_Pesquisa.Tables(0).Rows(0).Item("X_GRAVAR_SERIE_AO_DIGITAR").ToString)
+                    If Not IsDBNull(Ds_Pesquisa.Tables(0).Rows(0).Item("X_GRAVAR_SERIE_AO_DIGITAR")) Then X_Gravar_Serie_ao_Digitar = CBool(Ds_Pesquisa.Tables(0).Rows(0).Item("X_GRAVAR_SERIE_AO_DIGITAR").ToString)
                 End If
             End If
             ' On load, btn_Novo and btn_Editar still have their designer default Enabled, so
