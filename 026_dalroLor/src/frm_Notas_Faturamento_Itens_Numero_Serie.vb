@@ -877,7 +877,7 @@ Public Class frm_Notas_Faturamento_Itens_Numero_Serie
             If dsConfiguracao.Tables.Count > 0 Then
                 If dsConfiguracao.Tables(0).Rows.Count > 0 Then
                     X_Atualiza_OBS_Serie_Item = dsConfiguracao.Tables(0).Rows(0).Item("X_ATUALIZAR_OBSERVACAO_ITEM_SERIE").ToString
-                    X_Gravar_Serie_ao_Digitar = dsConfiguracao.Tables(0).Rows(0).Item("X_GRAVAR_SERIE_AO_DIGITAR").ToString
+                    If Not IsDBNull(dsConfiguracao.Tables(0).Rows(0).Item("X_GRAVAR_SERIE_AO_DIGITAR")) Then X_Gravar_Serie_ao_Digitar = dsConfiguracao.Tables(0).Rows(0).Item("X_GRAVAR_SERIE_AO_DIGITAR").ToString
                 End If
             End If
 
