@@ -243,7 +243,7 @@ Partial Public Class frm_Notas_Faturamento
                     ' X_Envio_Email_Automatico two lines below, so both fields always hold the
                     ' same value after load.
                     X_Enviar_Email_Notas_Faturamento = dT_Config_Padr_Sis.Tables(0).Rows(0).Item("X_ENVIAR_EMAIL_NOTAS_FATURAMENTO").ToString
-                    X_Gravar_Serie_ao_Digitar = dT_Config_Padr_Sis.Tables(0).Rows(0).Item("X_GRAVAR_SERIE_AO_DIGITAR").ToString
+                    If Not IsDBNull(dT_Config_Padr_Sis.Tables(0).Rows(0).Item("X_GRAVAR_SERIE_AO_DIGITAR")) Then X_Gravar_Serie_ao_Digitar = dT_Config_Padr_Sis.Tables(0).Rows(0).Item("X_GRAVAR_SERIE_AO_DIGITAR").ToString
                     X_Envio_Email_Automatico = dT_Config_Padr_Sis.Tables(0).Rows(0).Item("X_ENVIAR_EMAIL_NOTAS_FATURAMENTO").ToString
                     X_Bloquear_Lcto_Dias_Venda_Vencido = dT_Config_Padr_Sis.Tables(0).Rows(0).Item("X_BLOQUEAR_LCTO_DIAS_VENDA_VENCIDO").ToString
                     validarFiliaisCarteiraPagamento = dT_Config_Padr_Sis.Tables(0).Rows(0).Item("X_VALIDAR_CLIENTES_FILIAL")
