@@ -324,7 +324,7 @@ Partial Public Class frm_Outras_Notas
             CPAD = Get_Configuracoes_Padrao_Sistema()
             If CPAD.Tables.Count > 0 Then
                 If CPAD.Tables(0).Rows.Count > 0 Then
-                    X_Gravar_Serie_ao_Digitar = CPAD.Tables(0).Rows(0).Item("X_GRAVAR_SERIE_AO_DIGITAR").ToString
+                    If Not IsDBNull(CPAD.Tables(0).Rows(0).Item("X_GRAVAR_SERIE_AO_DIGITAR")) Then X_Gravar_Serie_ao_Digitar = CPAD.Tables(0).Rows(0).Item("X_GRAVAR_SERIE_AO_DIGITAR").ToString
                     ' This column is assigned without ToString, unlike the other settings.
                     validarFiliaisCarteiraPagamento = CPAD.Tables(0).Rows(0).Item("X_VALIDAR_CLIENTES_FILIAL")
                 End If
