@@ -307,12 +307,12 @@ Public Class frm_Notas_Faturamento_Itens_Numero_Serie
             End If
 
             If frm_Chamou = "frm_Notas_Faturamento" Then
-                If dgv_Detalhamento.RowCount = Convert.ToDouble(itemNota.Quantidade) AndAlso Not IsNumeric(lbl_ID.Text) Then
+                If dgv_Detalhamento.RowCount >= Convert.ToDouble(itemNota.Quantidade) AndAlso Not IsNumeric(lbl_ID.Text) Then
                     MsgBox("QUANTIDADE DE SÉRIE ULTRAPASSOU A QUANTIDADE DE PRODUTOS!" & vbNewLine & vbNewLine & "QUANTIDADE DE SÉRIES PERMITIDAS: " & itemNota.Quantidade, vbExclamation, My.Application.Info.Title)
                     Exit Sub
                 End If
             ElseIf frm_Chamou = "frm_Notas_Faturamento_Itens" Then
-                If dgv_Detalhamento.RowCount = CDbl(ed_NrQuantidade.Text) AndAlso Not IsNumeric(lbl_ID.Text) Then
+                If dgv_Detalhamento.RowCount >= CDbl(ed_NrQuantidade.Text) AndAlso Not IsNumeric(lbl_ID.Text) Then
                     MsgBox("QUANTIDADE DE SÉRIE ULTRAPASSOU A QUANTIDADE DE PRODUTOS!" & vbNewLine & vbNewLine & "QUANTIDADE DE SÉRIES PERMITIDAS: " & ed_NrQuantidade.Text, vbExclamation, My.Application.Info.Title)
                     Exit Sub
                 End If
