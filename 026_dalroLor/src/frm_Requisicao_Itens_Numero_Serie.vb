@@ -269,7 +269,7 @@ Public Class frm_Requisicao_Itens_Numero_Serie
                 Procedures.Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Serie, "Número de Série é Obrigatório.", ErrorIconAlignment.MiddleLeft)
             End If
 
-            If Me.dgv_Detalhamento.RowCount = frm_Requisicao_Itens.txt_NrQuantidade.Text Then
+            If Me.dgv_Detalhamento.RowCount >= frm_Requisicao_Itens.txt_NrQuantidade.Text Then
                 If Not IsNumeric(Me.lbl_Item.Text) Then
                     MsgBox("QUANTIDADE DE SÉRIE ULTRAPASSOU A QUANTIDADE DE PRODUTOS!" & vbNewLine & vbNewLine & _
                            "QUANTIDADE DE SÉRIES PERMITIDAS: " & frm_Requisicao_Itens.txt_NrQuantidade.Text, MsgBoxStyle.Exclamation, My.Application.Info.Title)
@@ -383,7 +383,7 @@ Public Class frm_Requisicao_Itens_Numero_Serie
                 Procedures.Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Serie, "Número de Série é Obrigatório.", ErrorIconAlignment.MiddleLeft)
             End If
 
-            If Me.dgv_Detalhamento.RowCount = frm_Requisicao_Itens.txt_NrQuantidade.Text Then
+            If Me.dgv_Detalhamento.RowCount >= frm_Requisicao_Itens.txt_NrQuantidade.Text Then
                 If Not IsNumeric(Me.lbl_Item.Text) Then
                     MsgBox("QUANTIDADE DE SÉRIE ULTRAPASSOU A QUANTIDADE DE PRODUTOS!" & vbNewLine & vbNewLine & _
                            "QUANTIDADE DE SÉRIES PERMITIDAS: " & frm_Requisicao_Itens.txt_NrQuantidade.Text, MsgBoxStyle.Exclamation, My.Application.Info.Title)
