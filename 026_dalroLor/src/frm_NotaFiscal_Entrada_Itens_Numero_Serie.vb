@@ -266,11 +266,11 @@ Public Class frm_NotaFiscal_Entrada_Itens_Numero_Serie
                 ' existing row may be saved. Example: with quantity 10 and 10 rows in the grid, a
                 ' new serial is refused, but an edit of row 3 goes through. The label text is
                 ' converted to a number for the comparison.
-                If dgv_Detalhamento.RowCount = frm_NotaFiscal_Entrada_Itens.lbl_NrQuantidade_Convertida.Text Then
+                If dgv_Detalhamento.RowCount >= frm_NotaFiscal_Entrada_Itens.lbl_NrQuantidade_Convertida.Text Then
                     If Not testaQuantidadeSeries(frm_NotaFiscal_Entrada_Itens.lbl_NrQuantidade_Convertida.Text) Then Exit Sub
                 End If
             Else
-                If dgv_Detalhamento.RowCount = frm_NotaFiscal_Entrada_Itens.txt_NrQuantidade.Text Then
+                If dgv_Detalhamento.RowCount >= frm_NotaFiscal_Entrada_Itens.txt_NrQuantidade.Text Then
                     If Not testaQuantidadeSeries(frm_NotaFiscal_Entrada_Itens.txt_NrQuantidade.Text) Then Exit Sub
                 End If
             End If
