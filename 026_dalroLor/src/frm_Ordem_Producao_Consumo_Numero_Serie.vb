@@ -322,7 +322,7 @@ Public Class frm_Ordem_Producao_Consumo_Numero_Serie
             ' With quantity 5 and 5 grid rows, a new serial is refused. Editing an existing row,
             ' where lbl_ID is numeric, still passes. Non-numeric quantity text raises an error
             ' here, which the Catch handles.
-            If dgv_Detalhamento.RowCount = frm_Ordem_Producao_Consumo.txt_NrQuantidade_Apontada.Text Then
+            If dgv_Detalhamento.RowCount >= frm_Ordem_Producao_Consumo.txt_NrQuantidade_Apontada.Text Then
                 If Not IsNumeric(lbl_ID.Text) Then
                     MsgBox("QUANTIDADE DE SÉRIE ULTRAPASSOU A QUANTIDADE DE PRODUTOS!" & vbCrLf & vbCrLf & "QUANTIDADE DE SÉRIES PERMITIDAS: " & frm_Ordem_Producao_Consumo.txt_NrQuantidade_Apontada.Text, MsgBoxStyle.Exclamation, My.Application.Info.Title)
                     txt_Serie.Text = ""
