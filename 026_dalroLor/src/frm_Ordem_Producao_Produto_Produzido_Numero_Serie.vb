@@ -316,7 +316,7 @@ Public Class frm_Ordem_Producao_Produto_Produzido_Numero_Serie
             ' The cap applies only to new serials, those with no item number yet. Edits of saved
             ' rows still pass. With a produced quantity of 5 and 5 rows in the grid, a sixth
             ' serial is refused and the field is cleared.
-            If (Me.dgv_Detalhamento.RowCount = (CDbl(frm_Ordem_Producao_Produto_Produzido.txt_NrQuantidade_Produzida.Text))) Then
+            If (Me.dgv_Detalhamento.RowCount >= (CDbl(frm_Ordem_Producao_Produto_Produzido.txt_NrQuantidade_Produzida.Text))) Then
                 If Not (IsNumeric(Me.lbl_Item.Text)) Then
                     MsgBox("QUANTIDADE DE SÉRIE ULTRAPASSOU A QUANTIDADE DE PRODUTOS!" + vbCrLf + vbCrLf +
                            "QUANTIDADE DE SÉRIES PERMITIDAS: " + frm_Ordem_Producao_Produto_Produzido.txt_NrQuantidade_Produzida.Text, MsgBoxStyle.Exclamation, My.Application.Info.Title)
