@@ -287,6 +287,7 @@ Public Class frm_Pedidos_Dados_Agropecuarios
 
             Call Application.DoEvents()
             Call Controla_Botoes(4)
+            Call Loading_Fim(False)
             frm_Principal.st_Status.Text = "Pronto."
 
         Catch Ex As Exception
@@ -750,6 +751,8 @@ Public Class frm_Pedidos_Dados_Agropecuarios
 
                 Call Deleta_Dados("TBL_DEFENSIVOS_AGRICOLAS",
                               $"CD_ID = {idDefensivo}")
+
+                If _idDefensivoEdicao = idDefensivo Then _idDefensivoEdicao = 0
 
                 If _defensivosInseridos.Contains(idDefensivo) Then _defensivosInseridos.Remove(idDefensivo)
 
