@@ -101,9 +101,9 @@ Partial Public Class frm_Outras_Notas_Itens_Declaracao_Importacao
                 .Fields("DT_REGISTRO_DI").Value = txt_DtRegistroDI.Text
                 .Fields("DS_LOCAL_DESEMBARACO").Value = txt_Local_Desembaraco.Text
                 .Fields("DS_UF_DESEMBARACO").Value = txt_UF_Desembaraco.Text
-                ' An invalid or blank date is not written, so on an edit the stored DT_DESEMBARACO
-                ' keeps its previous value.
-                If IsDate(txt_DtDesembaraco.Text) Then .Fields("DT_DESEMBARACO").Value = txt_DtDesembaraco.Text
+                ' This is written only when the text is a valid date. Otherwise NULL is stored,
+                ' like the other optional fields.
+                If IsDate(txt_DtDesembaraco.Text) Then .Fields("DT_DESEMBARACO").Value = txt_DtDesembaraco.Text Else .Fields("DT_DESEMBARACO").Value = DBNull.Value
                 .Fields("CD_EXPORTADOR").Value = txt_CodExportador.Text
                 ' The combo's SelectedIndex is stored as the number and Localizar sets it back
                 ' from that number, so the combo items must keep their order.
