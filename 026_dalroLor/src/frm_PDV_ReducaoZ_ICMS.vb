@@ -665,6 +665,7 @@ Public Class frm_PDV_ReducaoZ_ICMS
     Private Sub frm_PDV_ReducaoZ_ICMS_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         Try
             If (frm_Nome = "CHAMOU_CADASTRO") AndAlso (Codigo_Pesquisado > 0) Then
+                Call Alinha_Header()
                 Call Localizar()
                 Exit Sub
             End If
