@@ -322,6 +322,7 @@ Public Class frm_Pais
                 ' the client cursor and becomes the form's current record.
                 lbl_Cod.Text = tb.Fields("CD_PAIS").Value
             End If
+            tb.Close()
 
             'FINALIZA MENSAGEM DE ESPERA DE GRAVAÇÃO DOS DADOS
             frm_Principal.st_Status.Text = "Pronto."
@@ -379,6 +380,7 @@ Public Class frm_Pais
             If IsDBNull(tb.Fields("DS_LOGINAT").Value) = False Then
                 lbl_UsuarioAt.Text = tb.Fields("DS_LOGINAT").Value
             End If
+            tb.Close()
 
             ' Keeps the value of the focused field as loaded, so its Validating handler can skip
             ' checks when the text has not changed.
