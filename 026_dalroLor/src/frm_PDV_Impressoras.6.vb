@@ -3,14 +3,12 @@ Partial Public Class frm_PDV_Impressoras
 
 #Region "Flowlayout"
     ''' <summary>
-    ''' A positive value clears the icon, and Formata_Campos runs afterwards in every case that
-    ''' doesn't throw.
+    ''' A positive value clears the icon, and Formata_Campos runs afterwards in every case, also
+    ''' for a cleared field.
     ''' </summary>
     Private Sub txt_VlSolicitar_Sangria_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_VlSolicitar_Sangria.Validating
         Try
-            ' If the text cannot be compared as a number, the exception goes to the catch, and
-            ' Formata_Campos is skipped.
-            If txt_VlSolicitar_Sangria.Text > 0 Then
+            If IsNumeric(txt_VlSolicitar_Sangria.Text) AndAlso txt_VlSolicitar_Sangria.Text > 0 Then
                 Provider_Erro(frm_Principal.ErrorProvider, txt_VlSolicitar_Sangria, "", ErrorIconAlignment.MiddleLeft)
             End If
             Call Formata_Campos()
