@@ -29,6 +29,7 @@ Partial Public Class frm_Importar_Cupom
                 Try
                     If RsImpressora.RecordCount = 0 Then
                         Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Impressora, "Nenhum Registro com este Código.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
+                        lbl_Impressora.Text = ""
                         ' Cancelling keeps focus in the box until a known code is entered.
                         e.Cancel = True
                     Else

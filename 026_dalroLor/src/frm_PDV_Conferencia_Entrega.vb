@@ -731,6 +731,7 @@ Public Class frm_PDV_Conferencia_Entrega
                     If .RecordCount = 0 Then
 
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Impressora, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
+                        lbl_Impressora.Text = ""
                         e.Cancel = True
 
                     Else

@@ -46,6 +46,7 @@ Partial Public Class frm_PDV_ReducaoZ
                     ' non-numeric code shows an error but still lets focus move on.
                     If .RecordCount = 0 Then
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Impressora, "Nenhum Registro com este Código", ErrorIconAlignment.MiddleLeft)
+                        lbl_Impressora.Text = ""
                         e.Cancel = True
                     Else
                         ' Only the current (first) row is read. If more than one printer row has

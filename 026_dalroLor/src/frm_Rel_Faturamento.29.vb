@@ -230,6 +230,7 @@ Partial Public Class frm_Rel_Faturamento
                 With vRs
                     If .RecordCount = 0 Then
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_Impressora, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
+                        lbl_Impressora.Text = ""
                         e.Cancel = True
                     Else
                         lbl_Impressora.Text = .Fields("DS_IMPRESSORA").Value

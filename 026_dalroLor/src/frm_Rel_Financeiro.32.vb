@@ -112,6 +112,7 @@ Partial Public Class frm_Rel_Financeiro
                 St_Sql = String.Empty
                 If RsAux.RecordCount = 0 Then
                     Provider_Erro(frm_Principal.ErrorProvider, txt_Impressora, "Nenhum Registro com este Código.", Windows.Forms.ErrorIconAlignment.MiddleLeft)
+                    lbl_Impressora.Text = ""
                     ' Cancelling keeps focus in the field. The user cannot leave it with an
                     ' unmatched code until the code is corrected or made non-numeric, for example
                     ' by emptying the box.
