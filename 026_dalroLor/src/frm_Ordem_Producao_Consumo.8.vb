@@ -108,9 +108,7 @@ Partial Public Class frm_Ordem_Producao_Consumo
                     End If
 
                     Finally
-                        If .State = 1 Then
-                            .Close()
-                        End If
+                        Fechar_Recordset(X_RecordSet)
                     End Try
                     X_RecordSet = Nothing
                 End With

@@ -128,7 +128,7 @@ Partial Public Class frm_Ordem_Servico
                             Call Provider_Erro(frm_Principal.ErrorProvider, txt_Pais_De_Orgiem, "", ErrorIconAlignment.MiddleLeft)
                         End If
                     Finally
-                        If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
+                        Fechar_Recordset(Rst_Pequisa)
                     End Try
                     Rst_Pequisa = Nothing
                 End With
@@ -219,7 +219,7 @@ Partial Public Class frm_Ordem_Servico
                             Call Provider_Erro(frm_Principal.ErrorProvider, txt_Pais_De_Destino, "", ErrorIconAlignment.MiddleLeft)
                         End If
                     Finally
-                        If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
+                        Fechar_Recordset(Rst_Pequisa)
                     End Try
                     Rst_Pequisa = Nothing
                 End With
@@ -527,7 +527,7 @@ Partial Public Class frm_Ordem_Servico
                             Call Provider_Erro(frm_Principal.ErrorProvider, txt_Pais_Origem_Carga, "", ErrorIconAlignment.MiddleLeft)
                         End If
                     Finally
-                        If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
+                        Fechar_Recordset(Rst_Pequisa)
                     End Try
                     Rst_Pequisa = Nothing
                 End With

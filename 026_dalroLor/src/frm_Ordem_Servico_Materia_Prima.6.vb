@@ -70,7 +70,7 @@ Partial Public Class frm_Ordem_Servico_Materia_Prima
                     _loteServico.ValidarHabilitacaoLoteMaterial(txt_Produto.Text, Label16, txtLote, lbl_Lote, btnLote, False)
                     .Close()
                     Finally
-                        If .State = 1 Then : .Close() : End If
+                        Fechar_Recordset(rs)
                     End Try
                 End With
 

@@ -211,11 +211,7 @@ Partial Public Class frm_Outras_Notas
 
                 End If
 
-                If .State = 1 Then
-
-                    .Close()
-
-                End If
+                Fechar_Recordset(RSItens)
 
             End With
 
