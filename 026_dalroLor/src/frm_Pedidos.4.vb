@@ -6,8 +6,6 @@ Partial Public Class frm_Pedidos
 
     Private Sub Gera_PreVenda()
 
-        Dim Transacao_Aberta As Boolean = False
-
         Try
 
             Dim _Codigo_PreVenda As String
@@ -45,7 +43,6 @@ Partial Public Class frm_Pedidos
             SQL = "INSERT INTO dbo.TBL_PDV_PRE_VENDA (  CD_VENDEDOR,    CD_USUARIO,             CD_USUARIOAT,       CD_CLIENTE, CD_CARTEIRA, CD_FORMA_PAGAMENTO, CD_STATUS, DT_EMISSAO, DT_CADASTRO, DT_ATUALIZACAO, DS_OBSERVACOES,		     VL_DESCONTO, NR_ITENS, VL_TOTAL, CD_EMPRESA,CD_FILIAL,VL_DESCONTO_ITEM, X_PRE_VENDA_MESCLADA,  NR_REGISTRO_BLOQUEADO_EDICAO, CD_USUARIO_EDITANDO_REGISTRO, CD_ENTIDADE_AUTORIZADA, CD_PEDIDO) SELECT                              CD_VENDEDOR, " & Codigo_Usuario & "," & Codigo_Usuario & ", CD_CLIENTE, CD_CARTEIRA, CD_FORMA_PAGAMENTO, 1	    , DT_EMISSAO, GETDATE(),   GETDATE(),      SUBSTRING(DS_OBS, 1,300), VL_DESCONTO, NR_ITENS, VL_TOTAL, CD_EMPRESA,CD_FILIAL,				  0,					0,  NR_REGISTRO_BLOQUEADO_EDICAO, CD_USUARIO_EDITANDO_REGISTRO, CD_ENTIDADE_AUTORIZADA, " & lbl_Cod.Text & " FROM dbo.TBL_PEDIDOS WHERE CD_PEDIDO = " & lbl_Cod.Text
 
             ConexaoBd.CnBanco.BeginTrans()
-            Transacao_Aberta = True
 
             ConexaoBd.CnBanco.Execute(SQL)
 
@@ -80,7 +77,6 @@ Partial Public Class frm_Pedidos
             ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_PEDIDOS SET CD_STATUS = " & Status_Preencher & " WHERE CD_PEDIDO = " & lbl_Cod.Text)
 
             ConexaoBd.CnBanco.CommitTrans()
-            Transacao_Aberta = False
 
             txt_Status.Text = Status_Preencher
 
@@ -102,10 +98,7 @@ Partial Public Class frm_Pedidos
 
 
         Catch ex As Exception
-            If Transacao_Aberta = True Then
-                Transacao_Aberta = False
-                ConexaoBd.CnBanco.RollbackTrans()
-            End If
+            Call Transacao_Cancelar(Me)
             ' Runs on every error, including ones raised before the trigger was disabled.
             ConexaoBd.CnBanco.Execute("ALTER TABLE DBO.TBL_PDV_PRE_VENDA_ITENS ENABLE TRIGGER TRG_TBL_PDV_PRE_VENDA_ITENS_REGINSERIR ")
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
