@@ -328,6 +328,7 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
                                                        Tabela!CD_FILIAL,
                                                        Tabela!CD_SERIE_NF,
                                                        Cod_Lancamento_NF) = 0 Then
+                            Transacao_Cancelar(Me)
                             Exit Sub
                         End If
 
@@ -436,7 +437,7 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
                                 ' billing. This branch only runs when X_Gerar_Outras is False,
                                 ' because PR_DESCONTO_FINANCEIRO is selected only from
                                 ' TBL_NOTAS_FATURAMENTO.
-                                If Ds_Total_Parcela <> ((Tabela!VL_TOTAL) - ((Tabela!VL_TOTAL) * (Tabela!PR_DESCONTO_FINANCEIRO / 100))) Then
+                                If Ds_Total_Parcela <> Round(CDbl((Tabela!VL_TOTAL) - ((Tabela!VL_TOTAL) * (Tabela!PR_DESCONTO_FINANCEIRO / 100))), 2) Then
                                     Call Transacao_Cancelar(Me)
                                     MsgBox("Valor das Parcelas não Confere com Total da Nota Fiscal.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                                     Exit Sub
@@ -545,7 +546,7 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
                     If IsNumeric(Ds_CEREAIS) Then
 
                         CnBanco.Execute("UPDATE DBO.TBL_CEREAIS_MOVIMENTO_ENTRADA_SAIDA SET NR_NFE = " & _
-                                        Tabela!NR_DOCUMENTO & " WHERE (" & _
+                                        Ds_Numero_Documento & " WHERE (" & _
                                         Ds_Campo_Gerar_NF & " = " & _
                                         Ds_CEREAIS & ")")
 
