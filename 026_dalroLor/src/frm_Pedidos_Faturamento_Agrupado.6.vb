@@ -367,7 +367,11 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
 
                     Sql_Campos = String.Empty
 
-                    Documento_Status = CByte(.Fields("CD_STATUS").Value)
+                    Try
+                        Documento_Status = CByte(.Fields("CD_STATUS").Value)
+                    Finally
+                        Fechar_Recordset(Rst_RecordSet)
+                    End Try
                 End With
             End If
         Catch Ex As Exception
