@@ -10,9 +10,9 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
                                           ByVal Cod_Lancamento_NF As String,
                                           ByVal Nr_Documento As String) As Boolean
         ' Returns True when a title already exists or was created, and False after reporting an
-        ' error. Header and instalments are separate statements with no transaction. If an
-        ' instalment insert fails, the header stays, and the next call returns True early without
-        ' adding instalments.
+        ' error. Header and instalments are written inside the transaction Documento_Fatura opened,
+        ' which it cancels when this returns False, so a failed instalment insert also undoes the
+        ' header.
         Try
 
             Dim Rst_Titulo_AReceber As ADODB.Recordset
@@ -90,7 +90,7 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
                             ' the current culture, so a comma decimal separator is replaced, e.g.
                             ' "5,25" becomes 5.25 as a SQL literal.
                             ConexaoBd.CnBanco.Execute("INSERT INTO DBO.TBL_FINANCEIRO_TITULOS_ARECEBER(CD_EMPRESA, CD_FILIAL, CD_CLIENTE, CD_VENDEDOR, CD_CARTEIRA, CD_FORMA_PAGAMENTO, CD_NOTA_FATURAMENTO,    CD_USUARIO, CD_USUARIOAT, DT_EMISSAO, DT_LANCAMENTO, NR_PARCELAS, DS_OBS, NR_DOCUMENTO,             VL_TITULO,                                   CD_MOEDA,                                                            VL_TITULO_MOEDA, VL_COTACAO, DS_ESPECIE,                     X_MOVIMENTA_LIMITE_CREDITO) " &
-                                                      "SELECT " & vbTab & "    " & vbTab & vbTab & "       " & vbTab & vbTab & "             CD_EMPRESA, CD_FILIAL, CD_CLIENTE, CD_VENDEDOR, CD_CARTEIRA, CD_FORMA_PAGAMENTO, CD_LANCAMENTO,          CD_USUARIO, CD_USUARIOAT, DT_EMISSAO, DT_EMISSAO,    NR_PARCELAS, DS_OBS, " & CStr(Int64.Parse(Nr_Documento)) & ", " & Vl_Total_Titulo & " - VL_ADMINISTRADORA_TEF,  CD_MOEDA, " & Vl_Total_Titulo & " / " & Replace(CStr(CDbl(Vl_Cotacao)), ",", ".") & "  - VL_ADMINISTRADORA_TEF, VL_COTACAO,       'NF', " & Convert.ToInt32(X_Movimenta_Limite_Credito) & " " &
+                                                      "SELECT " & vbTab & "    " & vbTab & vbTab & "       " & vbTab & vbTab & "             CD_EMPRESA, CD_FILIAL, CD_CLIENTE, CD_VENDEDOR, CD_CARTEIRA, CD_FORMA_PAGAMENTO, CD_LANCAMENTO,          CD_USUARIO, CD_USUARIOAT, DT_EMISSAO, DT_EMISSAO,    NR_PARCELAS, DS_OBS, " & CStr(Int64.Parse(Nr_Documento)) & ", " & Vl_Total_Titulo & " - VL_ADMINISTRADORA_TEF,  CD_MOEDA, (" & Vl_Total_Titulo & "  - VL_ADMINISTRADORA_TEF) / " & Replace(CStr(CDbl(Vl_Cotacao)), ",", ".") & ", VL_COTACAO,       'NF', " & Convert.ToInt32(X_Movimenta_Limite_Credito) & " " &
                                                       "FROM DBO.SEL_GERA_TITULOS_ARECEBER_NOTAS_FATURAMENTO WHERE CD_LANCAMENTO = " & Cod_Lancamento_NF)
                         Else
                             ' Without a numeric currency code and a positive rate, the
