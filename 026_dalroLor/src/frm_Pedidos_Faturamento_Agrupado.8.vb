@@ -10,6 +10,8 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
     ''' </summary>
     Private Function Gera_Caixa(ByVal Vl_Total_NF As String, ByVal Vl_Total_Servicos As String, ByVal Cod_Filial As String, ByVal Cod_Lancamento_NF As String, ByVal Num_Documento As String) As Boolean
 
+        Dim Rst As New ADODB.Recordset
+
         Try
 
             ' In this mode no cash entry is written, yet True lets the caller carry on.
@@ -24,7 +26,6 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
             ' input raises an error and the function returns False.
             Cod_Lancamento_NF = CStr(CLng(Cod_Lancamento_NF))
 
-            Dim Rst As New ADODB.Recordset
             Dim Sql As String
 
             With Rst
@@ -278,6 +279,10 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
             Trata_Erros(Exc.Message + vbCrLf + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
             Gera_Caixa = False
 
+        Finally
+
+            Fechar_Recordset(Rst)
+
         End Try
 
     End Function
@@ -397,12 +402,13 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
     ''' </summary>
     Public Function Verifica_Forma_Pagamento(ByVal Cod_Forma_Pagamento As Long) As Boolean
 
+        Dim Rst As New ADODB.Recordset
+
         Try
 
             frm_Principal.st_Status.Text = "Aguarde... Verificando Parcelas."
             Application.DoEvents()
 
-            Dim Rst As New ADODB.Recordset
             Dim Sql As String
 
             With Rst
@@ -431,6 +437,10 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
         Catch Exc As Exception
 
             Trata_Erros(Exc.Message + vbCrLf + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+
+        Finally
+
+            Fechar_Recordset(Rst)
 
         End Try
 
