@@ -97,7 +97,7 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
 
                             Else
 
-                                NFe.WS_Consulta_NFE(Variaveis.Ds_Nome_Certificado, NFe.WS_Endereco("NfeConsultaProtocolo", Nothing, 0), Ds_Senha, 2)
+                                NFe.WS_Consulta_NFE(Variaveis.Ds_Nome_Certificado, NFe.WS_Endereco("NfeConsultaProtocolo", Nothing, 0), Ds_Senha, 10)
 
                             End If
 
