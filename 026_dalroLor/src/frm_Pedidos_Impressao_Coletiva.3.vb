@@ -27,13 +27,18 @@ Partial Public Class frm_Pedidos_Impressao_Coletiva
 
             'Data de: Emissao
             If IsDate(txt_DtFinal_Emissao.Text) = True Then
-                ' This filter is added only when the final date parses. The initial date is still
-                ' converted with CDate, so a blank or invalid initial date throws here. Both dates
+                ' This filter is added only when the final date parses. A blank or invalid initial
+                ' date leaves the range open at the start. Both dates
                 ' are written as yyyy-MM-dd so the text does not depend on the Windows regional
                 ' settings. BETWEEN includes both ends.
-                vcsqlWhere = vcsqlWhere & " AND (DT_EMISSAO BETWEEN " &
-                "CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial_Emissao.Text), "yyyy-MM-dd") & "', 102) AND " &
-                "CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal_Emissao.Text), "yyyy-MM-dd") & "', 102))"
+                If IsDate(txt_DtInicial_Emissao.Text) = True Then
+                    vcsqlWhere = vcsqlWhere & " AND (DT_EMISSAO BETWEEN " &
+                    "CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial_Emissao.Text), "yyyy-MM-dd") & "', 102) AND " &
+                    "CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal_Emissao.Text), "yyyy-MM-dd") & "', 102))"
+                Else
+                    vcsqlWhere = vcsqlWhere & " AND (DT_EMISSAO <= " &
+                    "CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal_Emissao.Text), "yyyy-MM-dd") & "', 102))"
+                End If
             End If
 
             'Faixa de Valor
@@ -129,9 +134,13 @@ Partial Public Class frm_Pedidos_Impressao_Coletiva
 
                     Sql_Carga = Sql_Carga & ")"
 
-                    ' A load with no matching rows never reaches this line. The search then
-                    ' returns orders as if no load had been given.
+                    ' A load with no matching rows never reaches this line; the Else below then
+                    ' adds a filter that matches no order.
                     vcsqlWhere = vcsqlWhere & Sql_Carga
+
+                Else
+
+                    vcsqlWhere = vcsqlWhere & " AND (1 = 0)"
 
                 End If
 
