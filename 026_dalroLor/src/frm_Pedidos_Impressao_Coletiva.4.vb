@@ -284,7 +284,7 @@ Partial Public Class frm_Pedidos_Impressao_Coletiva
                 If Format_Data(txt_DtFinal_Emissao, txt_DtFinal_Emissao.Text) = False Then
                     e.Cancel = True
                     Exit Sub
-                ElseIf CDate(txt_DtFinal_Emissao.Text) < CDate(txt_DtInicial_Emissao.Text) Then
+                ElseIf IsDate(txt_DtInicial_Emissao.Text) AndAlso CDate(txt_DtFinal_Emissao.Text) < CDate(txt_DtInicial_Emissao.Text) Then
                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_DtFinal_Emissao, "A Data Final deve ser Maior que a Data Inicial.", ErrorIconAlignment.MiddleLeft)
                 Else
                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_DtInicial_Emissao, "", ErrorIconAlignment.MiddleLeft)
