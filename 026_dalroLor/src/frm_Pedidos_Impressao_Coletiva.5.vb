@@ -275,8 +275,9 @@ Partial Public Class frm_Pedidos_Impressao_Coletiva
                 rst_Cidade = Nothing
 
             Else
-                ' Unlike the load field, this branch leaves any earlier error icon in place.
+                ' As in the load field, this branch clears both the label and the error icon.
                 lbl_Cidade.Text = ""
+                Call Provider_Erro(frm_Principal.ErrorProvider, txt_Cidade, "", ErrorIconAlignment.MiddleLeft)
             End If
 
         Catch ex As Exception
