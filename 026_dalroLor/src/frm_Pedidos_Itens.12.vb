@@ -79,7 +79,7 @@ Partial Public Class frm_Pedidos_Itens
                 If R = 1 Then
                     txt_Aliquota_ICMS.Text = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "AL_ICMS_FORA", "SEL_PESQUISA_UF_CLIENTE_PEDIDOS", "CD_PEDIDO = " & Sql_Numero(frm_Pedidos.lbl_Cod.Text), "", "")
                 Else
-                    txt_Aliquota_ICMS.Text = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "AL_ICMS_FORA", "SEL_PESQUISA_UF_CLIENTE_PEDIDOS", "CD_PEDIDO = " & Sql_Numero(frm_Pedidos.lbl_Cod.Text), "", "")
+                    txt_Aliquota_ICMS.Text = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "AL_ICMS_DENTRO", "SEL_PESQUISA_UF_CLIENTE_PEDIDOS", "CD_PEDIDO = " & Sql_Numero(frm_Pedidos.lbl_Cod.Text), "", "")
                 End If
 
             End If
@@ -176,13 +176,15 @@ Partial Public Class frm_Pedidos_Itens
                       "WHERE (CD_MATERIAL = " & Sql_Numero(txt_Produto.Text) & ") " &
                       "ORDER BY DT_FABRICACAO ASC"
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst, Sql)
-                Sql = String.Empty
-                If .RecordCount > 0 Then
-                    txt_Lote.Text = .Fields("CD_LOTE").Value
-                    lbl_Lote.Text = .Fields("DS_LOTE").Value
-                End If
-
-                .Close()
+                Try
+                    Sql = String.Empty
+                    If .RecordCount > 0 Then
+                        txt_Lote.Text = .Fields("CD_LOTE").Value
+                        lbl_Lote.Text = .Fields("DS_LOTE").Value
+                    End If
+                Finally
+                    Fechar_Recordset(Rst)
+                End Try
                 Rst = Nothing
             End With
         Catch ex As Exception
@@ -272,6 +274,7 @@ Partial Public Class frm_Pedidos_Itens
             Else
                 ' With no orders, this call returns at once because it requires at least one row
                 ' in dgv_Pedidos.
+                dgv_Pedidos_Itens.DataSource = Nothing
                 Call Pesquisar_Pedidos_Itens()
             End If
 
