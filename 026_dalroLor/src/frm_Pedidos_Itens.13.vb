@@ -230,6 +230,7 @@ Partial Public Class frm_Pedidos_Itens
                         Dim X_Percentual As String = CDbl(X_Margem) / CDbl(txt_VlUnitario.Text) * 100
 
                         If CDbl(X_Margem) < CDbl(X_Configuracao_Margem_Produto) Then
+                            .Close()
                             MsgBox("Valor de Venda não Pode ser Inferior a Margem Mínima de Venda do Produto." & _
                                    "Verifique as Configurações do Produto.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
 
@@ -281,6 +282,7 @@ Partial Public Class frm_Pedidos_Itens
 
                         ' Same check, made against the subgroup minimum.
                         If CDbl(X_Margem) < CDbl(X_Configuracao_Margem_Subgrupo) Then
+                            .Close()
                             MsgBox("Valor de Venda não Pode ser Inferior a Margem Mínima de Venda do Produto." & _
                                    "Verifique as Configurações do Subgrupo do Produto.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
 
