@@ -230,6 +230,8 @@ Partial Public Class frm_Pedidos_Itens
 
                         End If
                     End If
+                    Fechar_Recordset(TbMateriais_CME_Empresa)
+                    TbMateriais_CME_Empresa = Nothing
                 End With
 
                 Dim TbMateriais As Recordset
@@ -285,6 +287,7 @@ Partial Public Class frm_Pedidos_Itens
                             End If
                         End If
                     End If
+                    Fechar_Recordset(TbMateriais)
                 End With
 
                 TbMateriais = New Recordset
@@ -331,6 +334,8 @@ Partial Public Class frm_Pedidos_Itens
                             End If
                         End If
                     End If
+                    Fechar_Recordset(TbMateriais)
+                    TbMateriais = Nothing
                 End With
 
                 Dim TbEMPRESAS_FILIAIS As Recordset
@@ -374,6 +379,8 @@ Partial Public Class frm_Pedidos_Itens
                             End If
                         End If
                     End If
+                    Fechar_Recordset(TbEMPRESAS_FILIAIS)
+                    TbEMPRESAS_FILIAIS = Nothing
                 End With
 
             End If
