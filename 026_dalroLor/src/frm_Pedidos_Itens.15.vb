@@ -317,17 +317,20 @@ Partial Public Class frm_Pedidos_Itens
             ' authorization has been recorded for this form.
             If dgv_Detalhamento.RowCount > 0 AndAlso autorizaValorInferiorMinimoCarteira = False Then
                 ' The wallet code is formatted with the invariant culture for the same reason. A
-                ' non-numeric wallet code throws and is caught, and the form then closes without
-                ' the check.
-                Dim valorMinimo As String = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "VL_MINIMO_PEDIDOS", "TBL_FINANCEIRO_CARTEIRA", "CD_CARTEIRA = " & CLng(frm_Pedidos.txt_Carteira.Text).ToString(Globalization.CultureInfo.InvariantCulture), "", "")
-                ' The total is read from the saved order row, not summed from the grid, so unsaved
-                ' edits in the grid do not count toward the minimum.
-                Dim valorPedido As String = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "VL_PRODUTOS", "TBL_PEDIDOS", "CD_PEDIDO = " & CLng(frm_Pedidos.lbl_Cod.Text).ToString(Globalization.CultureInfo.InvariantCulture), "", "")
+                ' non-numeric wallet code or order code skips the check.
+                Dim valorMinimo As String = ""
+                Dim valorPedido As String = ""
+                If IsNumeric(frm_Pedidos.txt_Carteira.Text) AndAlso IsNumeric(frm_Pedidos.lbl_Cod.Text) Then
+                    valorMinimo = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "VL_MINIMO_PEDIDOS", "TBL_FINANCEIRO_CARTEIRA", "CD_CARTEIRA = " & CLng(frm_Pedidos.txt_Carteira.Text).ToString(Globalization.CultureInfo.InvariantCulture), "", "")
+                    ' The total is read from the saved order row, not summed from the grid, so unsaved
+                    ' edits in the grid do not count toward the minimum.
+                    valorPedido = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "VL_PRODUTOS", "TBL_PEDIDOS", "CD_PEDIDO = " & CLng(frm_Pedidos.lbl_Cod.Text).ToString(Globalization.CultureInfo.InvariantCulture), "", "")
+                End If
 
                 ' A minimum of zero or less turns the check off. With a minimum of 500 and a
-                ' stored total of 420 the user is asked to authorize. Both values go through CDbl,
-                ' so an empty result from either lookup throws and lands in the Catch.
-                If CDbl(valorMinimo) > 0.0 AndAlso CDbl(valorPedido) < CDbl(valorMinimo) Then
+                ' stored total of 420 the user is asked to authorize. An empty or non-numeric
+                ' minimum skips the check; the total goes through CDbl.
+                If IsNumeric(valorMinimo) AndAlso CDbl(valorMinimo) > 0.0 AndAlso CDbl(valorPedido) < CDbl(valorMinimo) Then
                     If MsgBox("Valor Total do Pedido é Inferior ao Mínimo Configurado para a Carteira Atual." & vbCrLf &
                               "Verifique o Total do Pedido!" & vbCrLf &
                               "Deseja Efetuar Liberação?", vbQuestion + vbYesNo, My.Application.Info.Title) = vbYes Then
