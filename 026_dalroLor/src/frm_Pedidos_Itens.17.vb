@@ -273,6 +273,7 @@ Partial Public Class frm_Pedidos_Itens
                                 lbl_VlDesconto_Automatico.Text = 0
                                 lbl_PrDesconto_Automatico.Text = 0
                                 txt_VlUnitario.Focus()
+                                Call CalculaValorTotalItemValorMetragem()
                                 Call Formata_Campos()
                                 Exit Sub
                             End If
