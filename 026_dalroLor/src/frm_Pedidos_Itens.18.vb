@@ -187,6 +187,7 @@ Partial Public Class frm_Pedidos_Itens
     End Sub
 
     Private Sub txt_Lote_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+        Dim TbLotes As ADODB.Recordset = Nothing
         Try
             If IsNumeric(txt_Lote.Text) Then
 
@@ -194,7 +195,7 @@ Partial Public Class frm_Pedidos_Itens
                 ' Lets the status text repaint before the blocking query runs.
                 System.Windows.Forms.Application.DoEvents()
 
-                Dim TbLotes As New ADODB.Recordset
+                TbLotes = New ADODB.Recordset
                 With TbLotes
                     .ActiveConnection = CnBanco
                     ' A client-side cursor is needed for RecordCount to hold the real row count.
@@ -220,9 +221,8 @@ Partial Public Class frm_Pedidos_Itens
                         If Not String.IsNullOrWhiteSpace(txt_DescCampo) Then
                             PesquisaLoteAnterior(txt_DescCampo)
                         End If
-                        ' The label takes the raw field value, while the notes use the DBNull-safe
-                        ' copies below.
-                        lbl_Lote.Text = TbLotes.Fields("DS_LOTE").Value
+                        ' The label and the notes both use DBNull-safe values.
+                        lbl_Lote.Text = If(IsDBNull(TbLotes.Fields("DS_LOTE").Value), "", TbLotes.Fields("DS_LOTE").Value)
                         Dim descricaoLote As String = If(IsDBNull(TbLotes.Fields("DS_LOTE").Value), "", TbLotes.Fields("DS_LOTE").Value)
                         Dim codigoSafra As String = If(IsDBNull(TbLotes.Fields("CD_SAFRA").Value), "", TbLotes.Fields("CD_SAFRA").Value)
                         Dim descricaoSafra As String = If(IsDBNull(TbLotes.Fields("DS_SAFRA").Value), "", TbLotes.Fields("DS_SAFRA").Value)
@@ -253,6 +253,8 @@ Partial Public Class frm_Pedidos_Itens
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine &
                         "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            Fechar_Recordset(TbLotes)
         End Try
     End Sub
 
