@@ -444,8 +444,10 @@ Partial Public Class frm_Pedidos_Itens
 
                 ' The unit price cancels out, so for a nonzero price this equals quantity times
                 ' the adjusted area. For example, a quantity of 3 and 2 square units gives 6. It
-                ' replaces the value written on the line above.
-                Me.lbl_NrMetro_Quadrado_Calculado.Text = (CDbl(Me.txt_NrQuantidade.Text) * nmQuadrado * CDbl(Me.txt_VlUnitario.Text)) / CDbl(Me.txt_VlUnitario.Text)
+                ' replaces the value written on the line above only when the price is nonzero.
+                If CDbl(Me.txt_VlUnitario.Text) <> 0 Then
+                    Me.lbl_NrMetro_Quadrado_Calculado.Text = (CDbl(Me.txt_NrQuantidade.Text) * nmQuadrado * CDbl(Me.txt_VlUnitario.Text)) / CDbl(Me.txt_VlUnitario.Text)
+                End If
 
             End If
 
