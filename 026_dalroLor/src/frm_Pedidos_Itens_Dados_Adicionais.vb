@@ -117,8 +117,8 @@ Public Class frm_Pedidos_Itens_Dados_Adicionais
                             btn_Salvar.Enabled = False
                             btn_Excluir.Enabled = False
                         End If
-                        ' Clearing both snapshots means the next save after a reset has nothing to
-                        ' compare with, so no history is written for it.
+                        ' Clearing both snapshots means the next edit-mode pass takes a new
+                        ' "before" image.
                         ReDim Vetor_Dados_Atual(0)
                         ReDim Vetor_Dados_Anterior(0)
                         btn_Novo.Enabled = False
@@ -142,6 +142,8 @@ Public Class frm_Pedidos_Itens_Dados_Adicionais
                             End If
                             btn_Cancelar.Enabled = True
                         End If
+                        ' The "before" image is taken once, on the first edit-mode pass.
+                        If Vetor_Dados_Anterior.Length <= 1 Then Vetor_Dados_Anterior = Carrega_Vetor_Dados_Tela(Me)
 
                     Case 4 'Salvo!
                         Habilita_Campo(2, Me)
@@ -653,6 +655,7 @@ Public Class frm_Pedidos_Itens_Dados_Adicionais
     Private Sub frm_Pedidos_Itens_Dados_Adicionais_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
             If TbPermissoes.Fields("X_Alterar").Value = True Then
+                frm_Principal.ErrorProvider.Clear()
                 If btn_Editar.Enabled = False Then
                     Select Case MsgBox(Me.Text & " não salvo." & Chr(13) & "Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNoCancel + MsgBoxStyle.DefaultButton3, My.Application.Info.Title)
                         Case MsgBoxResult.Yes
@@ -667,7 +670,6 @@ Public Class frm_Pedidos_Itens_Dados_Adicionais
                             Exit Sub
                     End Select
                 End If
-                frm_Principal.ErrorProvider.Clear()
                 ' Closing stays blocked while Verifica_ErrorProvider returns True for this form.
                 e.Cancel = Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider)
             End If
