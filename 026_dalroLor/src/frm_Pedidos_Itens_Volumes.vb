@@ -235,7 +235,7 @@ Public Class frm_Pedidos_Itens_Volumes
       Formata_Campos()
 
       ' The whole package step runs only when the item grid has a pending edit or unsaved changes,
-      ' such as a ticked box. Otherwise only the message below is shown.
+      ' such as a ticked box. Otherwise nothing is done.
       If dgv_Pesquisa_Itens.IsCurrentCellDirty Or Ds_Pesquisa.HasChanges Then
 
         ' The cell being edited is committed first. Otherwise the last box ticked would not yet
@@ -386,9 +386,9 @@ Public Class frm_Pedidos_Itens_Volumes
 
         Formata_Campos()
 
-      End If
+        MsgBox("Arquivos Gerados com Sucesso.", vbInformation, My.Application.Info.Title)
 
-      MsgBox("Arquivos Gerados com Sucesso.", vbInformation, My.Application.Info.Title)
+      End If
 
       frm_Principal.st_Status.Text = "Pronto."
 
@@ -786,9 +786,9 @@ Public Class frm_Pedidos_Itens_Volumes
         Application.DoEvents()
 
         CnBanco.Execute("DELETE FROM DBO.TBL_PEDIDOS_ITENS_VOLUMES WHERE CD_ID = " & dgv_Pesquisa_Volumes.CurrentRow.Cells("CD_ID").Value)
-        ' After the delete, any package row no longer referenced by this order's items is also
-        ' removed.
-        CnBanco.Execute("DELETE FROM DBO.TBL_PEDIDOS_ITENS_VOLUMES WHERE (CD_ID NOT IN (SELECT CD_ID_VOLUME FROM DBO.TBL_PEDIDOS_ITENS WHERE (CD_PEDIDO = " & Cod_Pedido & ")))")
+        ' After the delete, any package row of this order no longer referenced by its items is
+        ' also removed.
+        Executar_Consulta("DELETE FROM DBO.TBL_PEDIDOS_ITENS_VOLUMES WHERE (CD_PEDIDO = ?) AND (CD_ID NOT IN (SELECT CD_ID_VOLUME FROM DBO.TBL_PEDIDOS_ITENS WHERE (CD_PEDIDO = " & Cod_Pedido & ")))", CLng(Cod_Pedido))
         ' Reloading refreshes both grids and resets the entry fields.
         Localizar()
 
