@@ -284,6 +284,8 @@ Desativar_Recursos:
 
         Catch ex As Exception
             Trata_Erros((ex.Message + Mensagens.ErrorMethod) & Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
+        Finally
+            frm_Principal.st_Status.Text = Descricoes.St_Principal_Status_Pronto
         End Try
     End Sub
 
