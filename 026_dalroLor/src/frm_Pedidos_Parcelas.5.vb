@@ -112,7 +112,7 @@ Partial Public Class frm_Pedidos_Parcelas
                 If Recordset.State = 1 Then Recordset.Close()
                 ' Total is the sum of unit price times quantity minus the prorated discount.
                 ' Example: 2 x 10.00 - 1.50 = 18.50.
-                Tabela = "Select sum ((vl_unitario * qtd_produto) - desconto_rateado) as total from tb_pedidos_produtos where num_pedido = " & CLng(ed_Pedido.Text) & " order by id_produto asc;"
+                Tabela = "Select sum ((vl_unitario * qtd_produto) - desconto_rateado) as total from tb_pedidos_produtos where num_pedido = " & CLng(ed_Pedido.Text) & ";"
                 Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbPedidos_Total, Tabela)
                 Tabela = String.Empty
                 ' This clears only the local alias. TbPedidos_Total stays open so it can be
@@ -124,7 +124,7 @@ Partial Public Class frm_Pedidos_Parcelas
                 ' Requery runs on every call, so product changes saved since the last load appear
                 ' in the total.
                 .Requery()
-                ed_VlTotal.Text = .Fields("total").Value
+                If IsDBNull(.Fields("total").Value) Then ed_VlTotal.Text = 0 Else ed_VlTotal.Text = .Fields("total").Value
             End With
 
             ' The instalment grid is loaded after the total is set, and formatting runs last. A
