@@ -7,12 +7,12 @@ Partial Public Class frm_Pedidos_Parcelas
     ''' tax values are read from whichever form frm_Chamou_Parcelas names.
     ''' </summary>
     Private Sub Gerar_Parcelas_Normal()
+        Dim rst_FrPagto As ADODB.Recordset = Nothing, rst_FrCond_Pagto As ADODB.Recordset = Nothing
         Try
             Dim VL_Total_Pedido As Double, Vl_Entrada As Double, exc_Seq As Double, Sm_Ult_Parc As Double
             Dim aux_Seq As String, aux_Pc_Entrada As String, aux_Nota As String
             Dim taxa_Frete As String, Taxa_Carteira As String
             Dim Sm_IPI_Frete As Boolean, Sm_ICMS_Subst As Boolean
-            Dim rst_FrPagto As ADODB.Recordset
 
             ' Generation runs only on an empty grid, so listed installments have to be removed
             ' before generating again.
@@ -132,7 +132,6 @@ Partial Public Class frm_Pedidos_Parcelas
             st_Status.Text = "Buscando Condições de Pagamento..."
             Application.DoEvents()
 
-            Dim rst_FrCond_Pagto As ADODB.Recordset
             rst_FrCond_Pagto = New ADODB.Recordset
 
             With rst_FrCond_Pagto
@@ -246,6 +245,7 @@ Partial Public Class frm_Pedidos_Parcelas
                         If IsNumeric(aux_Pc_Entrada) = False Then
 
                             MsgBox("Você não informou um Sequencial Válido!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                            .Close()
                             Exit Sub
 
                         End If
@@ -257,6 +257,7 @@ Partial Public Class frm_Pedidos_Parcelas
                         Vl_Entrada = (VL_Total_Pedido * (Format(CDbl(aux_Pc_Entrada), "0.00") / 100))
 
                         Vl_Entrada = Format(CDbl(Vl_Entrada), "0.00")
+                        exc_Seq = 0
 
                     End If
 
@@ -573,6 +574,8 @@ Partial Public Class frm_Pedidos_Parcelas
             ' Errors go to Trata_Erros with this method's name. Inserts already executed are not
             ' undone here, because none of them run inside a transaction.
             Trata_Erros(ex.Message & vbNewLine & "Function: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
+            Fechar_Recordset(rst_FrPagto)
+            Fechar_Recordset(rst_FrCond_Pagto)
         End Try
     End Sub
 
