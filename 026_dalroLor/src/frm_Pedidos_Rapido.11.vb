@@ -34,10 +34,10 @@ Partial Public Class frm_Pedidos_Rapido
                 Call Abrir_RecordSet(MethodBase.GetCurrentMethod().Name, Me.Name, 0, rst, Sql)
                 Sql = String.Empty
 
-                Aux_Carteira = .Fields("CD_CARTEIRA").Value
-                Aux_Forma_Pagamento = .Fields("CD_FORMA_PAGAMENTO").Value
-
                 If .RecordCount > 0 Then
+
+                    Aux_Carteira = .Fields("CD_CARTEIRA").Value
+                    Aux_Forma_Pagamento = .Fields("CD_FORMA_PAGAMENTO").Value
 
                     If Not IsDBNull(.Fields("CD_TABELA_PRECO").Value) Then
                         txt_Tabela_Preco.Text = .Fields("CD_TABELA_PRECO").Value
@@ -422,6 +422,7 @@ Partial Public Class frm_Pedidos_Rapido
             End With
 
         Catch Ex As Exception
+            Tem_Estoque_Produto_Consumo = False
             Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
 
