@@ -27,6 +27,8 @@ Partial Class frm_Pedidos_Rapido
     ''' </summary>
     Private Sub Copiar_Registro()
 
+        Dim rst As Recordset = Nothing
+
         Try
 
             ' The code is concatenated straight into every WHERE clause below, so it must be
@@ -88,7 +90,7 @@ Partial Class frm_Pedidos_Rapido
             ' header insert.
             Codigo_Pesquisado = Busca_Identity("TBL_PEDIDOS")
 
-            Dim rst As New Recordset
+            rst = New Recordset
 
             rst.ActiveConnection = CnBanco
             ' A client-side cursor makes RecordCount an actual row count. With a server-side
@@ -227,6 +229,10 @@ Partial Class frm_Pedidos_Rapido
             Trata_Erros(ex.Message & vbNewLine &
                         "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name,
                         Me.Name, Nothing)
+
+        Finally
+
+            Fechar_Recordset(rst)
 
         End Try
 
