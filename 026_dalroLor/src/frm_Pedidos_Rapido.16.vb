@@ -73,6 +73,7 @@ Partial Public Class frm_Pedidos_Rapido
 
                     End If
 
+                    Fechar_Recordset(RsMC)
                 End With
 
                 Dim RsMaterial As New Recordset : With RsMaterial
@@ -86,7 +87,7 @@ Partial Public Class frm_Pedidos_Rapido
 
                         ' Read before the same-state or out-of-state check, so the subgroup level
                         ' still gets it when this level has no numeric code.
-                        Cd_Estado = .Fields("CD_SUBGRUPO").Value
+                        If Not IsDBNull(.Fields("CD_SUBGRUPO").Value) Then Cd_Estado = .Fields("CD_SUBGRUPO").Value
 
                         If DsUF_Entidade = dsUF Then
                             If IsNumeric(.Fields("CD_CME_DUF").Value) Then
@@ -110,6 +111,7 @@ Partial Public Class frm_Pedidos_Rapido
 
                     End If
 
+                    Fechar_Recordset(RsMaterial)
                 End With
 
                 Dim RsSubGrupo As New Recordset : With RsSubGrupo
@@ -142,6 +144,7 @@ Partial Public Class frm_Pedidos_Rapido
 
                     End If
 
+                    Fechar_Recordset(RsSubGrupo)
                 End With
 
                 ' Last fallback: codes configured on the current branch, independent of the
@@ -174,6 +177,7 @@ Partial Public Class frm_Pedidos_Rapido
 
                     End If
 
+                    Fechar_Recordset(RsEmpresa)
                 End With
 
             End If
@@ -227,6 +231,8 @@ Partial Public Class frm_Pedidos_Rapido
                 End If
 
             End If
+
+            frm_Principal.st_Status.Text = "Pronto."
 
 
         Catch Ex As Exception
@@ -416,7 +422,7 @@ Partial Public Class frm_Pedidos_Rapido
 
             ' The customer's state code, one of the keys of the margin view together with product
             ' and ICMS rate.
-            Dim Cd_Estado As Int64 = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "CD_ESTADO", "SEL_ENTIDADES", "CD_ENTIDADE = " & txt_Cliente.Text, "", "")
+            Dim Cd_Estado As String = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "CD_ESTADO", "SEL_ENTIDADES", "CD_ENTIDADE = " & txt_Cliente.Text, "", "")
 
             If CBool(IsNumeric(Cd_Estado) = False) Then Exit Sub
 
