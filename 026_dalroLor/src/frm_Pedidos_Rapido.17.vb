@@ -14,13 +14,14 @@ Partial Public Class frm_Pedidos_Rapido
     ''' row is found, the fields keep their current values.
     ''' </summary>
     Private Sub Get_Tabela_Preco()
+        Dim rs As ADODB.Recordset = Nothing
         Try
             ' A non-numeric product code ends here, before any query runs and before the status
             ' text changes.
             If Not IsNumeric(txt_Produto.Text) Then Exit Sub
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela de Preço do Cliente."
             Application.DoEvents()
-            Dim rs As New ADODB.Recordset
+            rs = New ADODB.Recordset
             Dim SQL As String = ""
             Dim SQL_Moeda As String = String.Empty
 
@@ -147,10 +148,11 @@ Partial Public Class frm_Pedidos_Rapido
                 .Close()
                 rs = Nothing
             End With
-            ' Reached only without an error. After an exception, the status bar keeps its
-            ' "Aguarde..." text and rs is not closed.
+            ' Reached only without an error. After an exception, the Catch closes rs and
+            ' Trata_Erros marks the status text as failed.
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
+            Fechar_Recordset(rs)
             Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodInfo.GetCurrentMethod().Name, Name, Nothing)
         End Try
     End Sub
