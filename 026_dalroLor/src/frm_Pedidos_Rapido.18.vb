@@ -534,9 +534,9 @@ Partial Public Class frm_Pedidos_Rapido
                 If Linha_Atual >= 0 Then
 
                     dgv_Detalhamento.Rows(0).Selected = False
-                    dgv_Detalhamento.Rows(Linha_Atual).Selected = True
+                    dgv_Detalhamento.Rows(Math.Min(Linha_Atual, dgv_Detalhamento.RowCount - 1)).Selected = True
 
-                    dgv_Detalhamento.FirstDisplayedScrollingRowIndex = iTopRow
+                    dgv_Detalhamento.FirstDisplayedScrollingRowIndex = Math.Min(iTopRow, dgv_Detalhamento.RowCount - 1)
 
                 End If
 
