@@ -710,7 +710,7 @@ Partial Public Class frm_Pedidos_Rapido
         Catch ex As Exception
             ' Only pending edits on the recordset are discarded. Statements already executed, such
             ' as the discount reset and any Update already done, stay in the database.
-            Call TbPedidosItens.CancelUpdate()
+            If TbPedidosItens.State = 1 Then Call TbPedidosItens.CancelUpdate()
             Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
 
