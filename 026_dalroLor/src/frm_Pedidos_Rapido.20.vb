@@ -270,6 +270,8 @@ Partial Public Class frm_Pedidos_Rapido
                                 Centra_Pesquisa_Sem_Maximizar(frm_Autoriza_Credito)
 
                                 If X_Autorizou_Credito Then
+                                    .Close()
+                                    frm_Principal.st_Status.Text = "Pronto."
                                     Return True
                                 End If
                             End If
@@ -291,6 +293,8 @@ Partial Public Class frm_Pedidos_Rapido
 
                             If txt_Produto.Enabled Then txt_Produto.Focus()
 
+                            .Close()
+                            frm_Principal.st_Status.Text = "Pronto."
                             Return False
                         End If
                     End If
@@ -332,6 +336,8 @@ Partial Public Class frm_Pedidos_Rapido
                                 Centra_Pesquisa_Sem_Maximizar(frm_Autoriza_Credito)
 
                                 If X_Autorizou_Credito Then
+                                    .Close()
+                                    frm_Principal.st_Status.Text = "Pronto."
                                     Return True
                                 End If
                             End If
@@ -353,6 +359,8 @@ Partial Public Class frm_Pedidos_Rapido
 
                             If txt_Produto.Enabled Then txt_Produto.Focus()
 
+                            .Close()
+                            frm_Principal.st_Status.Text = "Pronto."
                             Return False
                         End If
                     End If
