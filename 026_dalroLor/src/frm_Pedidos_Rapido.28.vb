@@ -49,6 +49,7 @@ Partial Public Class frm_Pedidos_Rapido
                 If CDbl(TbMoeda.Fields("VL_COTACAO").Value) <= 0 Then
                     MsgBox("Valor da Última Cotação é Menor ou Igual a Zero!" & vbNewLine &
                            "Atualização não pode ser Realizada", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                    TbMoeda.Close()
                     Exit Sub
                 End If
 
@@ -56,7 +57,7 @@ Partial Public Class frm_Pedidos_Rapido
                 If MsgBox("Confirma Atualizar o Valor da Cotação do Pedido?" & vbNewLine &
                           "Data Última Cotação: " & Format(CDate(TbMoeda.Fields("DT_COTACAO").Value), "dd/MM/yyyy") & vbNewLine &
                           "Valor Última Cotação: " & Format(CDbl(TbMoeda.Fields("VL_COTACAO").Value), "#,####0.0000"),
-                          MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = vbNo Then Exit Sub
+                          MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = vbNo Then TbMoeda.Close() : Exit Sub
 
                 ' The rate is captured here because TbMoeda is closed and reopened for the items
                 ' query before the item loop uses it.
@@ -400,7 +401,7 @@ Partial Public Class frm_Pedidos_Rapido
                     ' those loads are skipped.
                     If Not IsNumeric(lbl_Cod.Text) Then
                         Call Gravar(0)
-                        If Not IsNumeric(lbl_Cod.Text) Then Exit Sub
+                        If Not IsNumeric(lbl_Cod.Text) Then TbLocalizar.Close() : Exit Sub
                     End If
 
                     ' Runs only after a valid code is found, so a rejected code leaves the taxes
