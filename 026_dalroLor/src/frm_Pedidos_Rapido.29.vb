@@ -26,6 +26,7 @@ Partial Public Class frm_Pedidos_Rapido
                         Dim t_rst As New ADODB.Recordset
                         Dim t_Sql As String
                         With t_rst
+                            Try
                             .ActiveConnection = CnBanco
                             .CursorLocation = ADODB.CursorLocationEnum.adUseClient
                             t_Sql = "SELECT DS_LOTE, CD_SAFRA, DS_SAFRA, DS_ESPECIE, DS_PENEIRA, DS_CERTIFICADO " & _
@@ -63,7 +64,9 @@ Partial Public Class frm_Pedidos_Rapido
                                     e.Cancel = True
                                 End If
                             End If
-                            .Close()
+                            Finally
+                                Fechar_Recordset(t_rst)
+                            End Try
                         End With
                         t_rst = Nothing
                     Else
@@ -132,7 +135,7 @@ Partial Public Class frm_Pedidos_Rapido
     End Sub
 
     Private Sub txt_VlDesconto_Produto_Validating(sender As System.Object, e As System.ComponentModel.CancelEventArgs) Handles txt_VlDesconto_Produto.Validating
-
+        Try
         If txt_VlDesconto_Produto.Text <> txt_DescCampo Then
 
             ' This runs before the total check and may reset the discount to zero, so the later
@@ -173,7 +176,7 @@ Partial Public Class frm_Pedidos_Rapido
                 End If
                 ' The percentage is derived from the value. For example, a discount of 30 on a
                 ' total of 200 gives 15.
-                txt_PrDesconto_Produto.Text = CDbl(txt_VlDesconto_Produto.Text) / CDbl(ed_VlTotal.Text) * 100
+                txt_PrDesconto_Produto.Text = If(CDbl(ed_VlTotal.Text) = 0, 0, CDbl(txt_VlDesconto_Produto.Text) / CDbl(ed_VlTotal.Text) * 100)
                 Call Formata_Campos()
                 ' Any accepted item discount clears X_Autorizou_Credito.
                 X_Autorizou_Credito = False
@@ -185,6 +188,10 @@ Partial Public Class frm_Pedidos_Rapido
                 Call Formata_Campos()
             End If
         End If
+        Catch ex As Exception
+            Call Trata_Erros(ex.Message & vbNewLine & _
+            "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+        End Try
     End Sub
 
     ''' <summary>
@@ -259,6 +266,7 @@ Partial Public Class frm_Pedidos_Rapido
                 End If
                 ' The value is derived from the percentage. For example, 15% of 200 gives 30.
                 txt_VlDesconto_Produto.Text = CDbl(ed_VlTotal.Text) * (CDbl(txt_PrDesconto_Produto.Text) / 100)
+                ValidarRegraDescontoMinimoItem()
                 Call Formata_Campos()
             End If
         End If
