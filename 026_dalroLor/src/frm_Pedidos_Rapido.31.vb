@@ -122,7 +122,7 @@ Partial Public Class frm_Pedidos_Rapido
 
             ' Takes the most recent positive quote for the currency. Val turns non-numeric text
             ' into 0.
-            If IsNumeric(frm_Pedidos.txt_Moeda.Text) Then Me.txt_VlUnitario_Moeda.Text =
+            If IsNumeric(Me.txt_Moeda.Text) Then Me.txt_VlUnitario_Moeda.Text =
                 Busca_Campo_Tabela(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "VL_COTACAO", "TBL_FINANCEIRO_MOEDAS_COTACAO", "VL_COTACAO > 0 AND CD_MOEDA = " & CLng(Val(Me.txt_Moeda.Text)), "TOP 1 VL_COTACAO", " ORDER BY DT_COTACAO DESC ")
 
             ' Each pricing step takes the current txt_VlUnitario as its input, so their order
