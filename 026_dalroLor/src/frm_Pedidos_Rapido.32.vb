@@ -71,6 +71,7 @@ Partial Public Class frm_Pedidos_Rapido
                 End With
 
                 TbBusca_Pel.Open(CmdBusca_Pel, , ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+                Try
                 Sql = String.Empty
 
                 If (TbBusca_Pel.RecordCount > 0) Then
@@ -83,7 +84,9 @@ Partial Public Class frm_Pedidos_Rapido
                     End If
 
                 End If
+                Finally
                 TbBusca_Pel.Close()
+                End Try
                 TbBusca_Pel = Nothing
             End If
 
@@ -98,7 +101,7 @@ Partial Public Class frm_Pedidos_Rapido
 
     End Sub
     Private Sub txt_VlTotal_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles ed_VlTotal.GotFocus, ed_VlTotal_Liquido_Item.GotFocus
-        Call ComFocus(Me, ed_VlTotal, "Valor Total do Produtos.", 0)
+        Call ComFocus(Me, sender, "Valor Total do Produtos.", 0)
     End Sub
     Private Sub txt_VlTotal_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles ed_VlTotal.KeyPress, ed_VlTotal_Liquido_Item.KeyPress
 
@@ -106,12 +109,12 @@ Partial Public Class frm_Pedidos_Rapido
 
     End Sub
     Private Sub txt_VlTotal_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles ed_VlTotal.LostFocus, ed_VlTotal_Liquido_Item.LostFocus
-        Call SemFocus(Me, ed_VlTotal, 1)
+        Call SemFocus(Me, sender, 1)
     End Sub
     Private Sub txt_VlTotal_Validating(ByVal sender As Object, ByVal e As CancelEventArgs) Handles ed_VlTotal.Validating, ed_VlTotal_Liquido_Item.Validating
         Try
 
-            If ed_VlTotal.Text = txt_DescCampo Then Exit Sub
+            If CType(sender, System.Windows.Forms.Control).Text = txt_DescCampo Then Exit Sub
 
             Call Formata_Campos()
 
@@ -239,6 +242,7 @@ Partial Public Class frm_Pedidos_Rapido
             If dgv_Detalhamento.Columns(e.ColumnIndex).Name = "BTN_EXCLUIR_PRODUTO" Then
                 If TbPermissoes.Fields("X_EXCLUIR").Value = False Then
                     MsgBox("Usuário sem Permissão para Excluir Dados!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                    frm_Principal.st_Status.Text = "Pronto."
                     Exit Sub
                 End If
 
@@ -246,7 +250,7 @@ Partial Public Class frm_Pedidos_Rapido
 
                 If IsServico = False Then
 
-                    If MsgBox("Confirma Remover Produto " & dgv_Detalhamento.CurrentRow.Cells(2).Value & " ?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.No Then Exit Sub
+                    If MsgBox("Confirma Remover Produto " & dgv_Detalhamento.CurrentRow.Cells(2).Value & " ?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.No Then frm_Principal.st_Status.Text = "Pronto." : Exit Sub
 
                     If IsNumeric(lbl_Cod.Text) Then
                         With CnBanco
@@ -269,7 +273,7 @@ Partial Public Class frm_Pedidos_Rapido
                     CarregarLotesQuantidadeIndisponivel(txt_Codigo.Text, "TBL_PEDIDOS_ITENS", LotesIndisponiveis)
                     _pedidoServico.ValidarDescontoQuantidadeSubGrupo(lbl_Cod.Text, CInt(dgv_Detalhamento.CurrentRow.Cells("CD_MATERIAL").Value))
                 Else
-                    If MsgBox("Confirma Remover Produto " & dgv_Detalhamento.CurrentRow.Cells(2).Value & " ?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.No Then Exit Sub
+                    If MsgBox("Confirma Remover Produto " & dgv_Detalhamento.CurrentRow.Cells(2).Value & " ?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.No Then frm_Principal.st_Status.Text = "Pronto." : Exit Sub
                     frm_Principal.st_Status.Text = "Aguarde... Excluindo Serviço do Pedido."
                     Application.DoEvents()
                     With CnBanco
@@ -287,6 +291,7 @@ Partial Public Class frm_Pedidos_Rapido
 
 
             Else
+                frm_Principal.st_Status.Text = "Pronto."
                 Exit Sub
             End If
 
