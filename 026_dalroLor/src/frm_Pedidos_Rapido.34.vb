@@ -313,7 +313,7 @@ Segue:
                 Dim nota As Integer = retornarValorConsulta(Of Integer)($"SELECT CD_NOTA FROM TBL_NOTAS_EMITIDAS WHERE CD_PEDIDO = {lbl_Cod.Text}",
                                                                         0, False)
 
-                If IsNumeric(nota) Then
+                If nota > 0 Then
                     frm_Nome = "CHAMOU_CADASTRO"
                     frm_Chamou = Me.Name
                     Codigo_Pesquisado = nota
