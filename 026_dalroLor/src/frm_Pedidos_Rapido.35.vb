@@ -493,6 +493,7 @@ Partial Public Class frm_Pedidos_Rapido
                Trim(Requisicao) <> "" Or
                Trim(Orcamento) <> "" Or
                Trim(OrdemProducao) <> "" Or
+               Trim(Carga) <> "" Or
                Trim(evento) <> "" Then
                 detalhesRastreamento = "Detalhes do Rastreamento." & vbCrLf & vbCrLf
             End If
@@ -509,7 +510,7 @@ Partial Public Class frm_Pedidos_Rapido
                 End If
 
                 If Trim(Nota_Emitida) <> "" Then
-                    detalhesRastreamento = detalhesRastreamento & vbCrLf & "Lançamento em Notas Emitidas Nr.: " & Nota_Emitida
+                    detalhesRastreamento = detalhesRastreamento & vbCrLf & Nota_Emitida
                 End If
 
                 If Trim(Orcamento) <> "" Then
