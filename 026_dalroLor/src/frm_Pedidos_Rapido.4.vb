@@ -68,6 +68,7 @@ Partial Public Class frm_Pedidos_Rapido
             If IsNumeric(Me.lbl_Cod.Text) Then 'Exclusão de Pedido de Vendas
                 ' DefaultButton2 makes No the default, so pressing Enter does not delete.
                 If MsgBox("Confirma Exclusão do Pedido : " & Me.lbl_Cod.Text & "?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = MsgBoxResult.No Then
+                    frm_Principal.st_Status.Text = "Pronto."
                     Exit Sub
                 End If
                 'Verifica Se Existe Nota Fiscal Registra Para Afatamento Vinculado Ao Pedido Atual
