@@ -32,7 +32,7 @@ Partial Public Class frm_Pedidos_Rapido
                 Application.DoEvents()
 
                 If Comando = 0 Then
-                    If Not btn_Novo.Enabled Then Exit Sub
+                    If Not btn_Novo.Enabled Then frm_Principal.st_Status.Text = "Pronto." : Exit Sub
                     If Not btn_Editar.Enabled Then
                         If MsgBox("Salvar Registro?",
                                 MsgBoxStyle.YesNo + MsgBoxStyle.Question,
@@ -41,7 +41,7 @@ Partial Public Class frm_Pedidos_Rapido
 
                             ' A failed minimum-value check abandons the whole reset, so the
                             ' current order stays on screen.
-                            If Verifica_Minimo_Pedido() = False Then Exit Sub
+                            If Verifica_Minimo_Pedido() = False Then frm_Principal.st_Status.Text = "Pronto." : Exit Sub
 
                             ' Answering No skips saving but still falls through to the reset
                             ' below.
