@@ -251,9 +251,9 @@ Partial Public Class frm_Pedidos_Rapido
             txtValorFreteFOB.Text = Format(txtValorFreteFOB.Text, "Standard")
 
             ' Both fields are checked before the defaults below are applied. An invalid
-            ' quantity or price therefore leaves the earlier ed_VlTotal value in place. The
-            ' product uses the values as typed, before the decimal-place rounding further
-            ' down. Example: 3 × 12,50 = 37,50.
+            ' quantity or price leaves the earlier ed_VlTotal value in place here; the total
+            ' is worked out again further down from the defaulted values after the
+            ' decimal-place rounding. Example: 3 × 12,50 = 37,50.
             If IsNumeric(txt_NrQuantidade.Text) And IsNumeric(txt_VlUnitario.Text) Then
 
                 ed_VlTotal.Text = CDbl(txt_NrQuantidade.Text) * CDbl(txt_VlUnitario.Text)
@@ -383,11 +383,11 @@ Partial Public Class frm_Pedidos_Rapido
             End Select
 
             ' Whole-unit items are forced to an integer after the decimal formatting above, so
-            ' this overrides it. If the form has no active control, ActiveControl is Nothing
-            ' and the exception is caught below.
+            ' this overrides it. If the form has no active control, the selection step is
+            ' skipped.
             If X_Unidade_Inteira Then
                 txt_NrQuantidade.Text = Format(CDbl(txt_NrQuantidade.Text), "#0")
-                If Me.ActiveControl.Name = txt_NrQuantidade.Name Then
+                If Me.ActiveControl IsNot Nothing AndAlso Me.ActiveControl.Name = txt_NrQuantidade.Name Then
                     ' Shift+End selects from the caret to the end of the reformatted quantity,
                     ' so the user can type over it.
                     SendKeys.Send("+{END}")
@@ -482,8 +482,8 @@ Partial Public Class frm_Pedidos_Rapido
             ed_ValorIbsMunicipal.Text = Format(ed_ValorIbsMunicipal.Text, "Standard")
             ed_ValorIbsEstadual.Text = Format(ed_ValorIbsEstadual.Text, "Standard")
             ed_ValorCbs.Text = Format(ed_ValorCbs.Text, "Standard")
-            ed_VlTotal.Text = Format(ed_VlTotal.Text, "Standard")
-            ' Unlike ed_VlTotal, the foreign-currency total uses the quantity and unit price
+            ed_VlTotal.Text = Format(CDbl(txt_NrQuantidade.Text) * CDbl(txt_VlUnitario.Text), "Standard")
+            ' Like ed_VlTotal, the foreign-currency total uses the quantity and unit price
             ' after rounding.
             ed_VlTotal_Moeda.Text = CDbl(txt_NrQuantidade.Text) * CDbl(txt_VlUnitario_Moeda.Text)
             ed_VlTotal_Moeda.Text = Format(ed_VlTotal_Moeda.Text, "Standard")
