@@ -194,8 +194,8 @@ Partial Public Class frm_Pedidos_Servicos
     End Sub
 
     Private Sub txt_obra_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_obra.Validating
+        Dim RecAux As Recordset = Nothing
         Try
-            Dim RecAux As Recordset
             Dim X_Sql As String = ""
             If txt_obra.Text = Variaveis.txt_DescCampo Then Exit Sub
             If IsNumeric(txt_obra.Text) Then
@@ -219,6 +219,8 @@ Partial Public Class frm_Pedidos_Servicos
             End If
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            Fechar_Recordset(RecAux)
         End Try
     End Sub
 
