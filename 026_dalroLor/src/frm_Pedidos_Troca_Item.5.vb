@@ -44,10 +44,9 @@ Partial Public Class frm_Pedidos_Troca_Item
                     If IsNumeric(.Fields("CD_CLIENTE").Value) = True Then ed_Cliente.Text = .Fields("CD_CLIENTE").Value
                     If IsDBNull(.Fields("DS_CLIENTE").Value) = False Then lab_Cliente.Text = .Fields("DS_CLIENTE").Value & "  CNPJ: " & .Fields("NR_CPFCNPJ_ENTIDADE").Value & "  INSC. ESTADUAL: " & .Fields("NR_IE_ENTIDADE").Value & "  -  " & .Fields("DS_CIDADE_ENTIDADE").Value & "/" & .Fields("DS_UF_ENTIDADE").Value
 
-                    ' The UF is read back from the last two characters of the label. This holds
-                    ' only while the label text ends with DS_UF_ENTIDADE. When DS_CLIENTE is null
-                    ' the label is not rewritten, and the UF comes from its old text.
-                    Ds_UF_Entidade = Microsoft.VisualBasic.Right(lab_Cliente.Text, 2)
+                    ' The UF is read from the DS_UF_ENTIDADE field of this order, so it does not
+                    ' depend on the label text, which is not rewritten when DS_CLIENTE is null.
+                    Ds_UF_Entidade = Microsoft.VisualBasic.Right(.Fields("DS_UF_ENTIDADE").Value & "", 2)
                 Else
                     MsgBox("NENHUM PEDIDO LOCALIZADO COM ESSE CÓDIGO!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                 End If
