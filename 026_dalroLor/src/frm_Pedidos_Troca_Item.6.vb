@@ -178,9 +178,9 @@ Partial Public Class frm_Pedidos_Troca_Item
                 End If
             Else
                 ' When the branch and the customer are in different states, the material's
-                ' internal rate is not read. Whatever rate is already in the field is kept unless
-                ' it is zero or negative. An empty field makes CDbl throw, and the catch below
-                ' reports it.
+                ' internal rate is not read. The field is cleared first, so the rate is always
+                ' looked up for the current product.
+                Me.txt_Aliquota_ICMS.Text = 0
                 If CDbl(Me.txt_Aliquota_ICMS.Text) <= 0 Then
                     If Verifica_UF_Filial_Entidade(Variaveis.Codigo_Filial, Me.ed_Cliente.Text) = True Then
                         frm_Principal.st_Status.Text = "Aguarde... Pesquisando Aliquota Dentro UF Filial."
@@ -256,6 +256,10 @@ Partial Public Class frm_Pedidos_Troca_Item
     ''' columns otherwise.
     ''' </summary>
     Private Sub Busca_Natureza()
+        Dim Sql_Material As Recordset = Nothing
+        Dim Sql_Material_Prod As Recordset = Nothing
+        Dim Sql_Grupo As Recordset = Nothing
+        Dim Sql_Empresa_Filial As Recordset = Nothing
         Try
             Dim SQL As String
             ' X_Grupo stays "0" when the material query returns no row, so the subgroup stage then
@@ -268,7 +272,7 @@ Partial Public Class frm_Pedidos_Troca_Item
 
             Cd_Produto = Me.txt_Produto.Text
             If IsNumeric(Cd_Produto) = True Then
-                Dim Sql_Material As New Recordset
+                Sql_Material = New Recordset
                 With Sql_Material
                     .ActiveConnection = ConexaoBd.CnBanco
                     .CursorLocation = CursorLocationEnum.adUseClient
@@ -317,7 +321,7 @@ Partial Public Class frm_Pedidos_Troca_Item
                     End If
                 End With
 
-                Dim Sql_Material_Prod As New Recordset
+                Sql_Material_Prod = New Recordset
                 With Sql_Material_Prod
                     .ActiveConnection = ConexaoBd.CnBanco
                     .CursorLocation = CursorLocationEnum.adUseClient
@@ -358,7 +362,7 @@ Partial Public Class frm_Pedidos_Troca_Item
                     End If
                 End With
 
-                Dim Sql_Grupo As New Recordset
+                Sql_Grupo = New Recordset
                 With Sql_Grupo
                     .ActiveConnection = ConexaoBd.CnBanco
                     .CursorLocation = CursorLocationEnum.adUseClient
@@ -397,7 +401,7 @@ Partial Public Class frm_Pedidos_Troca_Item
                     End If
                 End With
 
-                Dim Sql_Empresa_Filial As New Recordset
+                Sql_Empresa_Filial = New Recordset
                 With Sql_Empresa_Filial
                     .ActiveConnection = ConexaoBd.CnBanco
                     .CursorLocation = CursorLocationEnum.adUseClient
@@ -435,6 +439,11 @@ Partial Public Class frm_Pedidos_Troca_Item
             Application.DoEvents()
         Catch ex As System.Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            Fechar_Recordset(Sql_Material)
+            Fechar_Recordset(Sql_Material_Prod)
+            Fechar_Recordset(Sql_Grupo)
+            Fechar_Recordset(Sql_Empresa_Filial)
         End Try
     End Sub
 
