@@ -313,13 +313,13 @@ Public Class frm_PesqCompras_Ordem_Compra
 
             X_Query = String.Empty
 
+            ' Clears only this user's rows before refilling. The table is shared, and the read
+            ' below filters it by CD_USUARIO.
+            CnBanco.Execute("DELETE FROM TMP_COMPRAS_ORDEM_COMPRA_ITENS_PESQUISA " &
+                               "WHERE CD_USUARIO = " & Codigo_Usuario)
             If Recordset1.RecordCount > 0 Then
                 st_Pesquisa.Text = "Aguarde... Pesquisando Itens."
                 Application.DoEvents()
-                ' Clears only this user's rows before refilling. The table is shared, and the read
-                ' below filters it by CD_USUARIO.
-                CnBanco.Execute("DELETE FROM TMP_COMPRAS_ORDEM_COMPRA_ITENS_PESQUISA " &
-                                   "WHERE CD_USUARIO = " & Codigo_Usuario)
                 Do Until Recordset1.EOF
                     ' One INSERT per item, tagged with the user code. Both company and branch come
                     ' from Codigo_Filial, the company through TBL_EMPRESAS_FILIAIS. Invoiced
