@@ -94,7 +94,7 @@ Partial Public Class frm_PesqContabil_Plano_Contas
                 Case Is = "frm_Financeiro_Baixa_Titulos_Dados_Gerar_Agrupamento"
                     frm_Financeiro_Baixa_Titulos_Dados_Gerar_Agrupamento.txt_Conta_CTB.Text = dgv_Pesquisa.CurrentRow.Cells("CD_CONTA").Value
                     frm_Financeiro_Baixa_Titulos_Dados_Gerar_Agrupamento.lbl_Conta_CTB.Text = dgv_Pesquisa.CurrentRow.Cells("DS_CONTA").Value
-                    Provider_Erro(frm_Principal.ErrorProvider, frm_Financeiro_Baixa_Titulos_Baixa_Multipla.txt_Conta_CTB, "", ErrorIconAlignment.MiddleLeft)
+                    Provider_Erro(frm_Principal.ErrorProvider, frm_Financeiro_Baixa_Titulos_Dados_Gerar_Agrupamento.txt_Conta_CTB, "", ErrorIconAlignment.MiddleLeft)
                     If X_Pesquisa_Nome_Digitado = True Then GoTo Fim
                     SendKeys.Send("{TAB}")
                 ' The key is "frm_EmpresaPesq_Tarifa_TEF" but the values go to frm_Empresa. The
