@@ -302,7 +302,7 @@ Public Class frm_PesqFinanceiro_Conta_Corrente_Adiantamento
             Exit Sub
         End If
         ' Row-header clicks report a negative column index and are ignored.
-        If e.ColumnIndex < 0 Then
+        If e.ColumnIndex < 0 OrElse e.RowIndex < 0 Then
             Exit Sub
         End If
         If dgv_Pesquisa.CurrentRow.Cells(e.ColumnIndex).OwningColumn.Name = "X_SELECIONAR" Then
