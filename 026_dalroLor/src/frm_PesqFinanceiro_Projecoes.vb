@@ -97,7 +97,7 @@ Public Class frm_PesqFinanceiro_Projecoes
                     '=== Lançamento.
                     Case 0
                         ' CLng throws on text that is not a whole number, and the Catch ends the
-                        ' search before any query runs. The key filter for fields 0, 1 and 3 goes
+                        ' search before any query runs. The key filter for fields 0 and 1 goes
                         ' through Funcoes.Numeros.
                         s_Criterio = s_Criterio & " AND " &
                                              "(" &
@@ -482,7 +482,7 @@ Public Class frm_PesqFinanceiro_Projecoes
 
             '=== Somente Números.
             Select Case Me.cmb_Campos.SelectedIndex
-                Case 0, 1, 3
+                Case 0, 1
                     ' Convert.ToInt32 on a char gives its code, for example '5' gives 53.
                     e.KeyChar = Convert.ToChar(Funcoes.Numeros(Convert.ToInt32(e.KeyChar)))
                  '=== Somente Letras.
