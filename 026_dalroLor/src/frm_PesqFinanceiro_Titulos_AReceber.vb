@@ -159,6 +159,7 @@ Public Class frm_PesqFinanceiro_Titulos_AReceber
             dgv_Pesquisa.DataSource = Bds_Dados
 
             If dgv_Pesquisa.RowCount = 0 Then
+                Pesquisar_Parcelas()
                 Msg = "Nenhum Registro Localizado." + vbCr + "Verifique seus Critérios de Pesquisa."
                 MsgBox(Msg, vbInformation, My.Application.Info.Title)
             Else
@@ -253,7 +254,7 @@ Public Class frm_PesqFinanceiro_Titulos_AReceber
                 SB.AppendLine(vbTab & vbTab & "VL_DESCONTO, ")
                 SB.AppendLine(vbTab & vbTab & "VL_JURO, ")
                 SB.AppendLine("              ")
-                SB.AppendLine(vbTab & vbTab & "CASE WHEN (" & vbTab & "SELECT TOP 1 C.CD_CONTA_CORRENTE")
+                SB.AppendLine(vbTab & vbTab & "CASE WHEN (" & vbTab & "SELECT TOP 1 CD_CONTA_CORRENTE")
                 SB.AppendLine(vbTab & vbTab & vbTab & vbTab & vbTab & "FROM TBL_FINANCEIRO_CONTA_CORRENTE ")
                 SB.AppendLine(vbTab & vbTab & vbTab & vbTab & vbTab & "WHERE CD_BACEN IN (SELECT CD_BACEN FROM TBL_FINANCEIRO_CONTA_CORRENTE_BACEN WHERE NR_BANCO = 237)) = B.CD_CONTA_CORRENTE")
                 SB.AppendLine(vbTab & vbTab & vbTab & " THEN VL_PAGAMENTO - VL_DESCONTO")
@@ -276,6 +277,7 @@ Public Class frm_PesqFinanceiro_Titulos_AReceber
 
                 st_Pesquisa.Text = "Pronto."
             Else
+                dgv_Pesquisa_Parcela_Baixa.DataSource = Nothing
                 Exit Sub
             End If
 
@@ -478,7 +480,7 @@ Public Class frm_PesqFinanceiro_Titulos_AReceber
 
         Try
             Select Case cmb_Campos.SelectedIndex
-                Case 0, 1, 2, 3, 13, 15
+                Case 0, 1, 2, 3, 13, 14, 15
                     e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
 
                 Case Else
