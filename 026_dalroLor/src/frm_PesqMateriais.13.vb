@@ -33,6 +33,7 @@ Partial Public Class frm_PesqMateriais
 
             Dim Obj_Imagem() As Byte
             Dim Stream_Imagem As MemoryStream
+            Dim Imagem_Anterior As Image = Me.pb_Produto.Image
 
             ' A row without a photo clears the picture so the previous material's image is not
             ' left showing.
@@ -41,7 +42,9 @@ Partial Public Class frm_PesqMateriais
                 Obj_Imagem = CType(Me.dgv_Pesquisa.CurrentRow.Cells.Item("_IM_FOTO").Value, Byte())
                 Stream_Imagem = New MemoryStream(Obj_Imagem)
 
-                Me.pb_Produto.Image = Image.FromStream(Stream_Imagem)
+                Using Imagem_Temp As Image = Image.FromStream(Stream_Imagem)
+                    Me.pb_Produto.Image = New Bitmap(Imagem_Temp)
+                End Using
 
                 Obj_Imagem = Nothing
                 Stream_Imagem.Close()
@@ -49,6 +52,10 @@ Partial Public Class frm_PesqMateriais
 
             Else
                 Me.pb_Produto.Image = Nothing
+            End If
+
+            If Imagem_Anterior IsNot Nothing Then
+                Imagem_Anterior.Dispose()
             End If
 
             frm_Principal.st_Status.Text = "Pronto."
