@@ -8,13 +8,13 @@ Partial Public Class frm_PesqMateriais
     ''' both branch and company code, so the query matches at most one branch row.
     ''' </summary>
     Private Sub Carrega_Configuracoes_Filial()
+        Dim Cn_Dados As New ADODB.Recordset
         Try
 
             st_Pesquisa.Text = "Aguarde... Carregando Configurações Filial."
             ' Lets the status label repaint before the query blocks the UI thread.
             System.Windows.Forms.Application.DoEvents()
 
-            Dim Cn_Dados As New ADODB.Recordset
             Dim Sql As String 'Comando sql
 
             With Cn_Dados
@@ -64,6 +64,8 @@ Partial Public Class frm_PesqMateriais
         Catch Ex As Exception
             ' After an error, both fields keep whatever values they held before this call.
             Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
+        Finally
+            Fechar_Recordset(Cn_Dados)
         End Try
     End Sub
 
