@@ -63,14 +63,15 @@ Partial Public Class frm_PesqMateriais
                     ' active at that moment.
                     SendKeys.Send("{TAB}")
 
-                ' Unlike the other branches, txt_Pedido is not cleared first, and it keeps its
-                ' trailing separator. Only codigos_Pesquisados is trimmed. No Tab is sent here.
+                ' Besides txt_Produto, this branch also fills codigos_Pesquisados. No Tab is sent
+                ' here.
                 Case "frm_Rel_Materiais"
+                    frm_Rel_Materiais.txt_Produto.Text = ""
 
                     Do While i_cont <= dgv_Pesquisa.RowCount - 1
                         If dgv_Pesquisa.Rows(i_cont).Selected = True Then
                             codigos_Pesquisados += dgv_Pesquisa.Rows(i_cont).Cells("CD_MATERIAL").Value & ";"
-                            frm_Rel_Materiais.txt_Pedido.Text += dgv_Pesquisa.Rows(i_cont).Cells("CD_MATERIAL").Value & ";"
+                            frm_Rel_Materiais.txt_Produto.Text += dgv_Pesquisa.Rows(i_cont).Cells("CD_MATERIAL").Value & ";"
                             frm_Rel_Materiais.lbl_Produto.Text = "SELEÇÃO MULTIPLA"
                         End If
                         i_cont += 1
@@ -78,6 +79,7 @@ Partial Public Class frm_PesqMateriais
                     ' Substring with length -1 throws if no row was selected, so the form is not
                     ' closed in that case.
                     codigos_Pesquisados = codigos_Pesquisados.Substring(0, codigos_Pesquisados.Length - 1)
+                    frm_Rel_Materiais.txt_Produto.Text = Mid(frm_Rel_Materiais.txt_Produto.Text, 1, Len(frm_Rel_Materiais.txt_Produto.Text) - 1)
                     Provider_Erro(frm_Principal.ErrorProvider, frm_Rel_Materiais.txt_Produto, "", ErrorIconAlignment.MiddleLeft)
 
 
