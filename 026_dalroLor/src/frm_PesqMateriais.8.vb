@@ -153,7 +153,7 @@ Partial Public Class frm_PesqMateriais
             dgv_Agregados.Columns("DS_FILIAL_AGREGADO").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
             dgv_Agregados.Columns("CD_MATERIAL_AGREGADO").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
             dgv_Agregados.Columns("DS_MATERIAL_AGREGADO").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
-            dgv_Agregados.Columns("DS_UNIDADE_AGREGADO").HeaderCell.Style.Alignment = DataGridViewContentAlignment.TopLeft
+            dgv_Agregados.Columns("DS_UNIDADE_AGREGADO").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
             dgv_Agregados.Columns("VL_CUSTO_MEDIO_AGREGADO").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleRight
             dgv_Agregados.Columns("VL_MINIMO_VENDA_AGREGADO").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleRight
             dgv_Agregados.Columns("VL_VENDA_AGREGADO").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleRight
@@ -297,12 +297,10 @@ Partial Public Class frm_PesqMateriais
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Vendas do Material."
             Application.DoEvents()
             Dim _Filtro_Basico As String = ""
-            ' Unlike Get_Estoque, this filter has neither X_ATIVA = 1 nor the branch filter. The
-            ' totals therefore cover every branch in the view, inactive and filtered-out ones
-            ' included, and can differ from the sum of the rows shown in dgv_Estoque. For example,
-            ' stock of 10 in an active branch and 4 in an inactive one shows a single row of 10 in
-            ' the branch grid but a total of 14 here.
-            _Filtro_Basico = "(CD_MATERIAL = " & CLng(dgv_Pesquisa.CurrentRow.Cells("CD_MATERIAL").Value) & ")"
+            ' As in Get_Estoque, this filter has X_ATIVA = 1 and the branch filter, so the totals
+            ' cover the same branches as the rows shown in dgv_Estoque.
+            _Filtro_Basico = "(CD_MATERIAL = " & CLng(dgv_Pesquisa.CurrentRow.Cells("CD_MATERIAL").Value) & ") AND (X_ATIVA = 1)"
+            _Filtro_Basico += Funcoes.ObterFiltroFilial("CD_FILIAL")
             '-----------------------------------------------------------------------------------------------------
             Dim RsAux As New ADODB.Recordset
             Dim BndS As New BindingSource
