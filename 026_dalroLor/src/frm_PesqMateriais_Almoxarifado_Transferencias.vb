@@ -120,6 +120,7 @@ Public Class frm_PesqMateriais_Almoxarifado_Transferencias
             dgv_Pesquisa.DataSource = senexBS
 
             If dgv_Pesquisa.RowCount = 0 Then
+                dgv_Pesquisa_Itens.DataSource = Nothing
                 MsgBox("Nenhum Registro Localizado." & Chr(13) &
                        "Verifique seus Critérios de Pesquisa.", vbInformation, My.Application.Info.Title)
             Else
