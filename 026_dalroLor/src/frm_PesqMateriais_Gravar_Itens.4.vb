@@ -16,6 +16,7 @@ Partial Public Class frm_PesqMateriais_Gravar_Itens
     ''' the form stays open and its dataset is emptied so a new search can be made.
     ''' </summary>
     Private Sub Selecionar(Optional X_Fechar As Boolean = True)
+        Dim RsPesquisa As ADODB.Recordset = Nothing
         Try
             ' With an empty grid nothing is saved, no warning is shown and the form is neither
             ' closed nor cleared.
@@ -33,7 +34,6 @@ Partial Public Class frm_PesqMateriais_Gravar_Itens
             Dim S_Codigo As String = ""
             Dim S_Cod_Movimentacao As String = ""
             Dim S_Descricao As String = ""
-            Dim RsPesquisa As ADODB.Recordset
 
             st_Pesquisa.Text = "Aguarde... Selecionando Dados."
             Application.DoEvents()
@@ -232,8 +232,14 @@ Partial Public Class frm_PesqMateriais_Gravar_Itens
                                         ' first. If it gives no positive value the grid price is
                                         ' used, and if that is not positive either the product is
                                         ' listed as having an invalid price.
+                                        Str_Valor_Com_Desconto = "0"
                                         If X_Material_Promocao = False Then
-                                            Get_Tabela_Preco(dgv_Pesquisa.Rows(I).Cells("CD_MATERIAL").Value, frm_Orcamentos.txt_Cliente.Text, frm_Orcamentos.txt_FrPagto.Text, frm_Orcamentos.txt_Carteira.Text, Str_Valor_Com_Desconto, Pr_Desconto, S_Valor_Desconto, Valor_Unidade_Estoque, Pr_Comissao_Item)
+                                            Select Case frm_Chamou_Pesquisa
+                                                Case "frm_Orcamentos_Itens"
+                                                    Get_Tabela_Preco(dgv_Pesquisa.Rows(I).Cells("CD_MATERIAL").Value, frm_Orcamentos.txt_Cliente.Text, frm_Orcamentos.txt_FrPagto.Text, frm_Orcamentos.txt_Carteira.Text, Str_Valor_Com_Desconto, Pr_Desconto, S_Valor_Desconto, Valor_Unidade_Estoque, Pr_Comissao_Item)
+                                                Case "frm_Orcamentos_Balcao"
+                                                    Get_Tabela_Preco(dgv_Pesquisa.Rows(I).Cells("CD_MATERIAL").Value, frm_Orcamentos_Balcao.txt_Cliente.Text, frm_Orcamentos_Balcao.txt_FrPagto.Text, frm_Orcamentos_Balcao.txt_Carteira.Text, Str_Valor_Com_Desconto, Pr_Desconto, S_Valor_Desconto, Valor_Unidade_Estoque, Pr_Comissao_Item)
+                                            End Select
 
                                             If CDbl(Str_Valor_Com_Desconto) <= 0 Then
                                                 If CDbl(dgv_Pesquisa.Rows(I).Cells("VL_VENDA").Value) > 0 Then
@@ -274,6 +280,11 @@ Partial Public Class frm_PesqMateriais_Gravar_Itens
                                             ' Reset for each row. It decides whether the ICMS rate
                                             ' has to be looked up separately before saving.
                                             X_Get_Grade_Tributaria = False
+                                            S_Al_Margem_Select = "0"
+                                            S_Al_ICMS_Select = "0"
+                                            S_Al_ICMS_SUBST_Select = "0"
+                                            S_Al_COFINS_Select = "0"
+                                            S_Al_PIS_Select = "0"
                                             If CDbl(dgv_Pesquisa.Rows(I).Cells("NR_PERCENTUAL_COMISSAO").Value) > 0 Then
                                                 Pr_Comissao_Item = dgv_Pesquisa.Rows(I).Cells("NR_PERCENTUAL_COMISSAO").Value
                                                 Pr_Comissao_Servico = dgv_Pesquisa.Rows(I).Cells("NR_PERCENTUAL_COMISSAO").Value
@@ -354,10 +365,10 @@ Partial Public Class frm_PesqMateriais_Gravar_Itens
                                             If IsNumeric(dgv_Pesquisa.Rows(I).Cells("VL_PROMOCAO").Value) And dgv_Pesquisa.Columns("VL_PROMOCAO").Visible = True Then
                                                 If CDbl(dgv_Pesquisa.Rows(I).Cells("VL_PROMOCAO").Value) > 0 Then
                                                     Str_Valor_Com_Desconto = CDbl(dgv_Pesquisa.Rows(I).Cells("VL_PROMOCAO").Value)
-                                                Else
+                                                ElseIf CDbl(dgv_Pesquisa.Rows(I).Cells("VL_VENDA").Value) > 0 Then
                                                     Str_Valor_Com_Desconto = CDbl(dgv_Pesquisa.Rows(I).Cells("VL_VENDA").Value)
                                                 End If
-                                            Else
+                                            ElseIf CDbl(dgv_Pesquisa.Rows(I).Cells("VL_VENDA").Value) > 0 Then
                                                 Str_Valor_Com_Desconto = CDbl(dgv_Pesquisa.Rows(I).Cells("VL_VENDA").Value)
                                             End If
 
@@ -691,12 +702,20 @@ Partial Public Class frm_PesqMateriais_Gravar_Itens
                 Ds_Pesquisa = New DataSet
             End If
 
-            Call GravarMD5(String.Format("CD_ORCAMENTO = {0}", S_Codigo), "TBL_ORCAMENTOS_ITENS", "")
+            If Trim(S_Codigo) <> "" Then
+                Select Case frm_Chamou_Pesquisa
+                    Case "frm_Orcamentos_Balcao", "frm_Orcamentos_Itens"
+                        Call GravarMD5(String.Format("CD_ORCAMENTO = {0}", S_Codigo), "TBL_ORCAMENTOS_ITENS", "")
+                End Select
+            End If
 
         Catch ex As Exception
             ' No transaction wraps the loop. Items updated before the error stay saved, and only
             ' the failing row and the rows after it are lost.
             Call Loading_Fim(False)
+
+            If RsPesquisa IsNot Nothing AndAlso RsPesquisa.State = 1 AndAlso Not RsPesquisa.BOF AndAlso Not RsPesquisa.EOF Then RsPesquisa.CancelUpdate()
+            Fechar_Recordset(RsPesquisa)
 
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
