@@ -161,8 +161,12 @@ Partial Public Class frm_PesqMateriais_Gravar_Itens
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Estoque Almoxarifado Material."
             Application.DoEvents()
 
-            ' With no stock rows, the warehouse grid keeps its previous contents.
-            If Me.dgv_Estoque.RowCount <= 0 Then Return
+            ' With no stock rows, the warehouse grid is emptied.
+            If Me.dgv_Estoque.RowCount <= 0 Then
+                Ds_Estoque_Almoxarifado.Clear()
+                frm_Principal.st_Status.Text = "Pronto."
+                Return
+            End If
 
             ' Scoped to the selected item, the current company and the current branch only.
             Dim tCodEmpresa As String = "(CD_MATERIAL = " & dgv_Pesquisa.CurrentRow.Cells("CD_MATERIAL").Value & ") AND (CD_EMPRESA = " & Codigo_Empresa & ") AND (CD_FILIAL = " & Codigo_Filial & ")"
@@ -203,6 +207,7 @@ Partial Public Class frm_PesqMateriais_Gravar_Itens
         'Vl_Unitario - Valor Unitário do Produto pela Tabela
         'Pr_Desconto - Valor do Percentual de Desconto da Tabela
         'Vl_Desconto - Valor do Desconto do Produto pela Tabela ( Preço * Desconto (%) ) * Quantidade
+        Dim Rs As ADODB.Recordset = Nothing
         Try
 
             'Variável para mostrar se não encontrou uma Tabela de Preço Válida.
@@ -216,7 +221,7 @@ Partial Public Class frm_PesqMateriais_Gravar_Itens
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela de Preço do Cliente."
             Application.DoEvents()
 
-            Dim Rs As New ADODB.Recordset
+            Rs = New ADODB.Recordset
             Dim SQL As String
 
             With Rs
@@ -304,6 +309,7 @@ Partial Public Class frm_PesqMateriais_Gravar_Itens
             frm_Principal.st_Status.Text = "Pronto."
 
         Catch ex As Exception
+            Fechar_Recordset(Rs)
             Call Trata_Erros(ex.Message + vbCrLf + "Natureza do Evento: " + System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
 
@@ -351,11 +357,14 @@ Partial Public Class frm_PesqMateriais_Gravar_Itens
     Private Sub frm_PesqMateriais_Gravar_Itens_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Try
             ' These are shared variables, so they are reset here to stop the next screen from
-            ' reading this form's state. The bitmaps created in Load are dropped too.
+            ' reading this form's state. The bitmaps created in Load are disposed too.
             Variaveis.frm_Nome = String.Empty
             Variaveis.frm_Chamou = String.Empty
             frm_Chamou_Pesquisa = String.Empty
             X_Pesquisa_Nome_Digitado = False
+            img_Estoque_Green?.Dispose()
+            img_Estoque_Yellow?.Dispose()
+            img_Estoque_Red?.Dispose()
             img_Estoque_Green = Nothing
             img_Estoque_Yellow = Nothing
             img_Estoque_Red = Nothing
