@@ -8,6 +8,7 @@ Partial Public Class frm_PesqMateriais_Gravar_Ordem_Compra_Itens
     Private Dt_Adapter As System.Data.OleDb.OleDbDataAdapter
 
     Private Sub Selecionar(Optional ByVal X_Fechar As Boolean = True)
+        Dim X_Recordset As ADODB.Recordset = Nothing
         Try
 
             ' With an empty grid nothing is saved and the form stays open.
@@ -48,7 +49,7 @@ Partial Public Class frm_PesqMateriais_Gravar_Ordem_Compra_Itens
                             x_Cod_Cliente_Fornecedor = Microsoft.VisualBasic.Right(frm_Compras_Ordem_Compra.lbl_Fornecedor.Text, 2)
                     End Select
                     Dim x_Insert As System.String = ""
-                    Dim X_Recordset As New ADODB.Recordset
+                    X_Recordset = New ADODB.Recordset
                     X_Recordset.ActiveConnection = ConexaoBd.CnBanco
                     X_Recordset.CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
@@ -56,9 +57,9 @@ Partial Public Class frm_PesqMateriais_Gravar_Ordem_Compra_Itens
 
                         If IsNumeric(dgv_Pesquisa.Rows(ii).Cells("NR_QUANTIDADE_VENDA").Value) Then
                             If CDbl(dgv_Pesquisa.Rows(ii).Cells("NR_QUANTIDADE_VENDA").Value) > 0 Then
-                                ' This cost check has no IsNumeric guard, so a non-numeric cost
-                                ' throws and stops the remaining rows.
-                                If CDbl(dgv_Pesquisa.Rows(ii).Cells("VL_CUSTO_REPOSICAO").Value) > 0 Then
+                                ' A blank or non-numeric cost skips the row instead of stopping
+                                ' the remaining rows.
+                                If IsNumeric(dgv_Pesquisa.Rows(ii).Cells("VL_CUSTO_REPOSICAO").Value) AndAlso CDbl(dgv_Pesquisa.Rows(ii).Cells("VL_CUSTO_REPOSICAO").Value) > 0 Then
 
                                     Select Case Variaveis.frm_Chamou
                                         Case "frm_Compras_Ordem_Compra_Itens"
@@ -182,7 +183,10 @@ Partial Public Class frm_PesqMateriais_Gravar_Ordem_Compra_Itens
 
 
         Catch ex As Exception
+            If X_Recordset IsNot Nothing AndAlso X_Recordset.State = 1 AndAlso Not X_Recordset.BOF AndAlso Not X_Recordset.EOF Then X_Recordset.CancelUpdate()
             Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
+        Finally
+            Fechar_Recordset(X_Recordset)
         End Try
     End Sub
 
