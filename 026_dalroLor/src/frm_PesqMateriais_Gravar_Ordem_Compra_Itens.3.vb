@@ -147,7 +147,10 @@ Partial Public Class frm_PesqMateriais_Gravar_Ordem_Compra_Itens
         Try
             Dim _Retornou As Boolean = False
 
-            If dgv_Estoque.RowCount <= 0 Then Exit Sub
+            If dgv_Estoque.RowCount <= 0 Then
+                dgv_Estoque_Totais.DataSource = Nothing
+                Exit Sub
+            End If
 
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Vendas do Material."
             Application.DoEvents()
