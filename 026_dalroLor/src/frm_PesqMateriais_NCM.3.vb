@@ -74,9 +74,9 @@ Partial Public Class frm_PesqMateriais_NCM
     Private Sub txt_Texto_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Texto.KeyPress
         Try
             Select Case cmb_Campos.SelectedIndex
-                Case -1
-                    ' Keys pass through Numeros only when no field is selected. Any chosen field,
-                    ' including the code field, goes through Letras.
+                Case 0
+                    ' Keys pass through Numeros only for the code field. Any other field goes
+                    ' through Letras.
                     e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
                 Case Else
                     e.KeyChar = Letras(e.KeyChar, False)
