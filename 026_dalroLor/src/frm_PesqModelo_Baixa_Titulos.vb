@@ -301,12 +301,10 @@ Public Class frm_PesqModelo_Baixa_Titulos
             End Select
 
             Call Close()
+            MyBase.Dispose()
 
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
-
-        Finally
-            MyBase.Dispose()
 
         End Try
     End Sub
