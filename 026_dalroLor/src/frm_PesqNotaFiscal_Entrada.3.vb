@@ -112,11 +112,12 @@ Partial Public Class frm_PesqNotaFiscal_Entrada
         End Try
     End Sub
     ''' <summary>
-    ''' Returns without touching the payments grid when there are no installments.
+    ''' Unbinds the payments grid and returns when there are no installments.
     ''' </summary>
     Private Sub Pesquisar_Baixa_Parcelas()
         Try
             If dgv_Pesquisa_Parcela.RowCount <= 0 Then
+                dgv_Pesquisa_Parcela_Baixa.DataSource = Nothing
                 Exit Sub
             End If
 
