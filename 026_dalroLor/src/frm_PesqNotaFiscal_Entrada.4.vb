@@ -208,6 +208,8 @@ Partial Public Class frm_PesqNotaFiscal_Entrada
 
                             Loop
 
+                            .Close()
+
                         End With
 
                         ' Runs only right after a fresh copy. Reused temporary rows are not
