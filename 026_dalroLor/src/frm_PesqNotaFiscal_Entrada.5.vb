@@ -86,8 +86,8 @@ Partial Public Class frm_PesqNotaFiscal_Entrada
                                 ' This branch has to be tested first. Its query returns no
                                 ' CD_ID_ITEM_DEVOLUCAO column, so the IsDBNull check below would
                                 ' fail on that recordset. When called from
-                                ' frm_Importar_Lancamentos, rows match on material and user only,
-                                ' across every entry.
+                                ' frm_Importar_Lancamentos, rows match on material, entry and
+                                ' user.
                                 If frm_Chamou = "frm_Importar_Lancamentos" Then
 
                                     ' Both SET expressions read the row as it was before the
@@ -99,9 +99,10 @@ Partial Public Class frm_PesqNotaFiscal_Entrada
                                                               "SET NR_QUANTIDADE_IMPORTAR = NR_QUANTIDADE_IMPORTAR - ?, " & _
                                                                   "NR_QUANTIDADE_SALDO    = NR_QUANTIDADE_IMPORTAR - ? " & _
                                                               "WHERE CD_MATERIAL = ? AND " & _
+                                                                    "CD_LANCAMENTO = ? AND " & _
                                                                     "CD_USUARIO = ?", _
                                                           CDbl(.Fields("NR_QUANTIDADE").Value), CDbl(.Fields("NR_QUANTIDADE").Value), _
-                                                          .Fields("CD_MATERIAL").Value, Codigo_Usuario)
+                                                          .Fields("CD_MATERIAL").Value, Cod_Lancamento, Codigo_Usuario)
                                 ElseIf IsDBNull(.Fields("CD_ID_ITEM_DEVOLUCAO").Value) Then
 
                                     ' Returned items with no item id are matched by material
