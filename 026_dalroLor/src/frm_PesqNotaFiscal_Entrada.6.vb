@@ -145,7 +145,7 @@ Partial Public Class frm_PesqNotaFiscal_Entrada
 
             ' Runs only when one of the branches above set X_Devolucao.
             If X_Devolucao Then
-                Get_CFOP_Devolucao(Me, frm_Outras_Notas.txt_TipoDoc.Text, Filtro_CFOP_Dados_Automatico)
+                Get_CFOP_Devolucao(Me, If(frm_Nome = "frm_Importar_Lancamentos", frm_Importar_Lancamentos.txt_TipoDoc.Text, frm_Outras_Notas.txt_TipoDoc.Text), Filtro_CFOP_Dados_Automatico)
             End If
 
             ' Created last, so an exception anywhere earlier in Load skips this line and leaves
