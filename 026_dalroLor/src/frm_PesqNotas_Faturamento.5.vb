@@ -93,6 +93,8 @@ Partial Public Class frm_PesqNotas_Faturamento
 
                             End While
 
+                            .Close()
+
                         End With
 
                         If X_Entrega_Futura Then
