@@ -82,6 +82,8 @@ Partial Public Class frm_PesqNotas_Faturamento
                     End While
                 End If
 
+                Fechar_Recordset(Rst)
+                Rst = Nothing
             End With
             Call Procedures.Loading_Fim(False)
             st_Pesquisa.Text = "Pronto."
