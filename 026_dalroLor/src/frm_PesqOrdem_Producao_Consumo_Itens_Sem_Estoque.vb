@@ -339,7 +339,7 @@ Public Class frm_PesqOrdem_Producao_Consumo_Itens_Sem_Estoque
             ' several materials can go into one request, while the lot and warehouse grids allow a
             ' single row.
             For Each itemPedido As DataGridViewRow In dgv_Estoque.Rows
-                If itemPedido.Selected Then
+                If itemPedido.Selected AndAlso cdSolicitacao.HasValue Then
                     ' The quantity sent is NR_QUANTIDADE, the order quantity shown as "Qtde
                     ' Ordem", not the difference from NR_ESTOQUE_DISPONIVEL.
                     svcSolicitacaoCompra.InserirItensSolicitacaoCompra(cdSolicitacao.Value, Variaveis.Codigo_Usuario, itemPedido.Cells("CD_MATERIAL").Value, itemPedido.Cells("NR_QUANTIDADE").Value)
