@@ -297,7 +297,7 @@ Partial Public Class frm_PesqOrdem_Servico
 
             '////----adicionado 20.11
             If (Trim(Criterio_Situacao) <> "") Then
-                Criterio_Pesquisa = Criterio_Pesquisa & " AND " & Criterio_Situacao & " OR (CD_STATUS_SITUACAO IS NULL)"
+                Criterio_Pesquisa = Criterio_Pesquisa & " AND (" & Criterio_Situacao & " OR (CD_STATUS_SITUACAO IS NULL))"
             End If
 
             Criterio_Pesquisa = Filtro_Binding_Source_Pesquisa(Criterio_Pesquisa)
