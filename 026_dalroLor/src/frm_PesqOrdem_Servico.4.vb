@@ -159,7 +159,7 @@ Partial Public Class frm_PesqOrdem_Servico
 
                         For Each row As DataGridViewRow In dgv_Pesquisa.SelectedRows
 
-                            If Not String.IsNullOrEmpty(row.Cells("CD_STATUS_SITUACAO").Value) Then
+                            If Not String.IsNullOrEmpty(Convert.ToString(row.Cells("CD_STATUS_SITUACAO").Value)) Then
 
                                 If Not PermiteGerarNF(row.Cells("CD_STATUS_SITUACAO").Value) Then
 
@@ -195,17 +195,17 @@ Partial Public Class frm_PesqOrdem_Servico
 
                             End If
 
-                        ElseIf algumItemRemovido = False And dgv_Pesquisa.SelectedRows.Count > 0 Then
+                        ElseIf dgv_Pesquisa.SelectedRows.Count > 0 Then
 
-                            ' A single selected row with nothing removed is imported directly.
-                            Codigo_Pesquisado = Me.dgv_Pesquisa.CurrentRow.Cells("CD_ORDEM").Value
+                            ' A single remaining selected row is imported directly.
+                            Codigo_Pesquisado = Me.dgv_Pesquisa.SelectedRows(0).Cells("CD_ORDEM").Value
                             frm_Importar_Lancamentos.Get_Ordem_Servico()
 
                             If MsgBox("Importar Outro Lançamento?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = MsgBoxResult.Yes Then
 
                                 ' Unlike Multi_Selecao, the exclusion is added only when the user
                                 ' chooses to import another.
-                                Filtro_Importacao = Filtro_Importacao + " AND (CD_ORDEM <> " & CLng(Me.dgv_Pesquisa.CurrentRow.Cells("CD_ORDEM").Value) & ")"
+                                Filtro_Importacao = Filtro_Importacao + " AND (CD_ORDEM <> " & CLng(Me.dgv_Pesquisa.SelectedRows(0).Cells("CD_ORDEM").Value) & ")"
                                 Me.Pesquisar()
                                 Exit Sub
 
@@ -213,8 +213,7 @@ Partial Public Class frm_PesqOrdem_Servico
 
                         Else
 
-                            ' Also reached when nothing is left selected. It is reached, too, when
-                            ' removal left one row or none, since algumItemRemovido is then True.
+                            ' Reached when nothing is left selected.
                             MsgBox("Item selecionado está com uma situação que não permite importação. Verifique novamente.", MsgBoxStyle.OkCancel + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, My.Application.Info.Title)
 
                             ' Searches again and exits before Me.Close, so the form stays open.
