@@ -200,6 +200,8 @@ Public Class frm_PesqOutras_Notas
             '
             If dgv_Pesquisa.RowCount = 0 Then
                 MsgBox("Nenhum Registro Localizado." & Chr(13) & "Verifique seus Critérios de Pesquisa.", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, My.Application.Info.Title)
+                Call Pesquisar_Itens()
+                Call Pesquisar_Parcelas()
             Else
                 dgv_Pesquisa.Focus()
                 '
@@ -529,7 +531,7 @@ Public Class frm_PesqOutras_Notas
             Select Case cmb_Campos.SelectedIndex
                 ' Fields searched by number or by date accept only what Numeros allows. CNPJ uses
                 ' NumerosComPonto, and every other field uses Letras.
-                Case 0, 1, 3, 4, 5, 6, 11, 12, 13, 14, 15 ' Só Números Códigos
+                Case 0, 1, 3, 4, 5, 6, 11, 12, 13, 14, 15, 16 ' Só Números Códigos
                     e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
                 Case 10 ' Cnpj
                     e.KeyChar = Convert.ToChar(NumerosComPonto(Convert.ToInt32(e.KeyChar)))
