@@ -451,7 +451,7 @@ Partial Public Class frm_PesqPadrao
                     cmb_Campos.Items.Add("CONTA CORRENTE")
 
                 Case "frm_Notas_Faturamento_Configuracoes_Conta_Contabil_Darf"
-                    Text = "Pesquisa Conta Corrente"
+                    Text = "Pesquisa Conta Contábil"
                     dgv_Pesquisa.Columns("DS_NOME").HeaderText = "Conta Contábil"
                     cmb_Campos.Items.Add("CONTA CONTÁBIL")
 
@@ -1293,7 +1293,7 @@ Partial Public Class frm_PesqPadrao
                 Case "frm_FuncionariosExpediente"
                     Text = "Pesquisa Funcionários Expedientes"
                     dgv_Pesquisa.Columns("DS_NOME").HeaderText = "Descrição"
-                    cmb_Campos.Items.Add("CÓDIGO")
+                    cmb_Campos.Items.Add("DESCRIÇÃO")
                 Case "frm_FuncionariosExpediente_Expediente"
                     Text = "Pesquisa Funcionários Expedientes"
                     dgv_Pesquisa.Columns("DS_NOME").HeaderText = "Descrição"
