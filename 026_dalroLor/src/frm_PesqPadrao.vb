@@ -1141,7 +1141,7 @@ Partial Public Class frm_PesqPadrao
                     ' string on empty input without raising. So here an empty selection still
                     ' reaches SelecionarConcluido and Close.
                     frm_Financeiro_Baixa_Titulos.txtCarteiraParcela.Text = frm_Financeiro_Baixa_Titulos.txtCarteiraParcela.Text.TrimEnd(";"c)
-                    Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, frm_Financeiro_Baixa_Titulos.txt_Carteira, "", ErrorIconAlignment.MiddleLeft)
+                    Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, frm_Financeiro_Baixa_Titulos.txtCarteiraParcela, "", ErrorIconAlignment.MiddleLeft)
                     SendKeys.Send("{TAB}")
                     'AJUSTE DO BROKER
 
