@@ -119,9 +119,8 @@ Partial Public Class frm_PesqPadrao_Tres_Colunas
                     For ln_qtd = 0 To dgv_Pesquisa.RowCount - 1
                         If dgv_Pesquisa.Rows(ln_qtd).Selected = True Then
                             frm_Rel_Faturamento.txt_Estado.Text = frm_Rel_Faturamento.txt_Estado.Text & dgv_Pesquisa.Rows(ln_qtd).Cells("DS_CAMPO_HUM").Value & ";"
-                            ' This branch sets txt_Estado itself, where the other cases set a
-                            ' label.
-                            frm_Rel_Faturamento.txt_Estado.Text = "SELEÇÃO MULTIPLA"
+                            ' Marks the label as a multiple selection, as the other cases do.
+                            frm_Rel_Faturamento.lbl_Estado.Text = "SELEÇÃO MULTIPLA"
                         End If
                     Next
                     frm_Rel_Faturamento.txt_Estado.Text = Mid(frm_Rel_Faturamento.txt_Estado.Text, 1, Len(frm_Rel_Faturamento.txt_Estado.Text) - 1)
