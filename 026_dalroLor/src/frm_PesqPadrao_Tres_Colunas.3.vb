@@ -1179,10 +1179,10 @@ Partial Public Class frm_PesqPadrao_Tres_Colunas
 
                     End If
 
-                    frm_Rel_Cadastros.txt_UF.Text = dgv_Pesquisa.CurrentRow.Cells("DS_CAMPO_HUM").Value
-                    frm_Rel_Cadastros.lbl_UF.Text = dgv_Pesquisa.CurrentRow.Cells("DS_CAMPO_DOIS").Value
+                    frm_Rel_Materiais.txt_Almoxarifado.Text = dgv_Pesquisa.CurrentRow.Cells("DS_CAMPO_HUM").Value
+                    frm_Rel_Materiais.lbl_Almoxarifado.Text = dgv_Pesquisa.CurrentRow.Cells("DS_CAMPO_DOIS").Value
 
-                    Procedures.Provider_Erro(frm_Principal.ErrorProvider, frm_Rel_Cadastros.txt_UF, "", ErrorIconAlignment.MiddleLeft)
+                    Procedures.Provider_Erro(frm_Principal.ErrorProvider, frm_Rel_Materiais.txt_Almoxarifado, "", ErrorIconAlignment.MiddleLeft)
 
                     Selecionar_Relatorios()
 
