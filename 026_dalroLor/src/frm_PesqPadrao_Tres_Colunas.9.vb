@@ -81,7 +81,7 @@ Partial Public Class frm_PesqPadrao_Tres_Colunas
                 Case "frm_Email_Configuracao_Email_Configuracao", "frm_Usuarios_Email_Configuracao", "frm_Financeiro_Configuracoes_CartaCobranca"
                     Procedures.Informacao_Tabelas(Me, "TBL_CONFIGURACOES_EMAIL", "SEL_CONFIGURACOES_EMAIL")
                 Case "frm_CTe_Configuracoes"
-                    Procedures.Informacao_Tabelas(Me, "TBL_NFSE_CONFIGURACOES", "SEL_NFSE_CONFIGURACOES")
+                    Procedures.Informacao_Tabelas(Me, "TBL_CTE_CONFIGURACOES", "SEL_CTE_CONFIGURACOES")
                 Case "frm_NFe_Configuracoes"
                     Procedures.Informacao_Tabelas(Me, "TBL_NFE_CONFIGURACOES", "SEL_NFE_CONFIGURACOES")
                 Case "frm_DCe_Configuracoes"
