@@ -728,7 +728,7 @@ Partial Public Class frm_PesqPadrao_Tres_Colunas
                                 If cmb_Metodo.SelectedIndex() = 0 Then
                                     Sql_Filtro += " AND (NR_AGENCIA Like '" & Texto_Sql(txt_Texto.Text) & "%')"
                                 Else
-                                    Sql_Filtro += " AND (NR_CONTA Like '%" & Texto_Sql(txt_Texto.Text) & "%')"
+                                    Sql_Filtro += " AND (NR_AGENCIA Like '%" & Texto_Sql(txt_Texto.Text) & "%')"
                                 End If
                             Case 2
                                 If cmb_Metodo.SelectedIndex() = 0 Then
