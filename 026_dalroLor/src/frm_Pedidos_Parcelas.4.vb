@@ -170,7 +170,7 @@ Partial Public Class frm_Pedidos_Parcelas
             frm_Principal.st_Status.Text = "PREPARANDO PARA LOCALIZAR O REGISTRO"
 
             'Carrega a parcela gravada 
-            Codigo_Pesquisado = ed_NrParcela.Text
+            Codigo_Pesquisado = TbPedidosParcelas.Fields("id_pedidos_parcelas").Value
             Call Localizar()
 
             Call Carrega_Totais_Parcelas()
