@@ -253,8 +253,8 @@ Partial Public Class frm_Pedidos_Troca_Item
     End Sub
 
     Private Sub Atualiza_Item()
+        Dim Item_Pedido As New ADODB.Recordset
         Try
-            Dim Item_Pedido As New ADODB.Recordset
             Dim SQL As String = ""
             Dim Tb_Itens_Pedidos As ADODB.Recordset = Item_Pedido
 
@@ -297,6 +297,7 @@ Partial Public Class frm_Pedidos_Troca_Item
             Tb_Itens_Pedidos = Nothing
 
         Catch ex As Exception
+            Fechar_Recordset(Item_Pedido)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
