@@ -62,6 +62,7 @@ Partial Public Class frm_Pedidos_Troca_Item
                     If .RecordCount = 0 Then
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Produto, "Nenhum Produto com este Código.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
 
+                        .Close()
                         Return False
                     End If
 
