@@ -78,8 +78,7 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
                 End Select
 
                 ' Narrows the search to the orders of the load as "(CD_PEDIDO = a OR CD_PEDIDO =
-                ' b)". If the load returns no rows, no condition is added and the search is not
-                ' narrowed by load.
+                ' b)". If the load returns no rows, a condition that matches nothing is added.
                 If IsNumeric(txt_Carga.Text) Then
 
                     frm_Principal.st_Status.Text = "Aguarde... Pesquisando Carga - Pedidos."
@@ -122,6 +121,10 @@ Partial Public Class frm_Pedidos_Faturamento_Agrupado
                             ' opened the group.
                             Filtro_Carga = Filtro_Carga & ")"
                             Filtro_SQL = Filtro_SQL & Filtro_Carga
+
+                        Else
+
+                            Filtro_SQL = Filtro_SQL & " AND (1 = 0)"
 
                         End If
 
