@@ -177,12 +177,17 @@ Partial Public Class frm_Impressao_Coletiva_Notas_Fiscais
                 wFiltroNfF = "(CD_LANCAMENTO > 0) AND (VL_TOTAL > 0) AND (CD_STATUS = 2 AND CD_STATUS_NFSE = 4)"
             End If
 
-            ' Only the final date is checked. Invalid text in the initial date makes CDate throw,
-            ' and the Catch reports it. Dates are written as yyyy-MM-dd so the literal does not
-            ' depend on the workstation culture.
+            ' The filter is added only when the final date parses. A blank or invalid initial date
+            ' leaves the range open at the start. Dates are written as yyyy-MM-dd so the literal
+            ' does not depend on the workstation culture.
             If IsDate(Me.txt_DtEmissao_Final.Text) Then
-                wFiltroNfF = wFiltroNfF & " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & Format(CDate(Me.txt_DtEmissao_Inicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(Me.txt_DtEmissao_Final.Text), "yyyy-MM-dd") & "', 102))"
-                wFiltroNfO = wFiltroNfO & " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & Format(CDate(Me.txt_DtEmissao_Inicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(Me.txt_DtEmissao_Final.Text), "yyyy-MM-dd") & "', 102))"
+                If IsDate(Me.txt_DtEmissao_Inicial.Text) Then
+                    wFiltroNfF = wFiltroNfF & " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & Format(CDate(Me.txt_DtEmissao_Inicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(Me.txt_DtEmissao_Final.Text), "yyyy-MM-dd") & "', 102))"
+                    wFiltroNfO = wFiltroNfO & " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & Format(CDate(Me.txt_DtEmissao_Inicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(Me.txt_DtEmissao_Final.Text), "yyyy-MM-dd") & "', 102))"
+                Else
+                    wFiltroNfF = wFiltroNfF & " AND (DT_EMISSAO <= CONVERT(DATETIME, '" & Format(CDate(Me.txt_DtEmissao_Final.Text), "yyyy-MM-dd") & "', 102))"
+                    wFiltroNfO = wFiltroNfO & " AND (DT_EMISSAO <= CONVERT(DATETIME, '" & Format(CDate(Me.txt_DtEmissao_Final.Text), "yyyy-MM-dd") & "', 102))"
+                End If
             End If
 
             ' Both bounds are required. Billing notes compare NR_DOCUMENTO, while emitted notes
