@@ -291,10 +291,10 @@ Desativar_Recursos:
 
     Private Sub Cancelar()
         Try
-            ' An existing instalment is reloaded from the database. Without an instalment number
-            ' the form returns to the new-record state.
-            If IsNumeric(ed_NrParcela.Text) Then
-                Codigo_Pesquisado = CLng(ed_NrParcela.Text)
+            ' An existing instalment is reloaded from the database by its id. Without one the
+            ' form returns to the new-record state.
+            If IsNumeric(lbl_ID.Text) Then
+                Codigo_Pesquisado = CLng(lbl_ID.Text)
                 Localizar()
 
             Else
