@@ -282,7 +282,10 @@ Partial Public Class frm_Notas_Faturamento_NFSe
             If X_NotaFiscal = 1 Then
                 ' Numbering runs inside the transaction, so the number is stored together with
                 ' status 2.
-                If Documento_NotaFiscal_Numero(X_NFe) = 0 Then Exit Sub
+                If Documento_NotaFiscal_Numero(X_NFe) = 0 Then
+                    Transacao_Cancelar(Me)
+                    Exit Sub
+                End If
             End If
 
             If Transacao_Finalizar(Me) = False Then Exit Sub
