@@ -27,13 +27,14 @@ Partial Public Class frm_Pedidos_Itens
                 Linha_Atual = 0
             ElseIf dgv_Detalhamento.RowCount > 0 Then
                 dgv_Detalhamento.ClearSelection()
-                ' Linha_Atual and iTopRow restore the selected row and scroll position. Both must
-                ' be below RowCount, or the assignment raises and the Catch skips Loading_Fim.
+                ' Linha_Atual and iTopRow restore the selected row and scroll position. A saved row
+                ' past the end selects the last row, and an iTopRow past the end is not applied.
+                If Linha_Atual >= dgv_Detalhamento.RowCount Then Linha_Atual = dgv_Detalhamento.RowCount - 1
                 If Linha_Atual >= 0 Then
                     dgv_Detalhamento.Rows.Item(0).Selected = False
                     dgv_Detalhamento.Rows.Item(Linha_Atual).Selected = True
                     dgv_Detalhamento.Rows.Item(Linha_Atual).Cells(0).Selected = True
-                    dgv_Detalhamento.FirstDisplayedScrollingRowIndex = iTopRow
+                    If iTopRow < dgv_Detalhamento.RowCount Then dgv_Detalhamento.FirstDisplayedScrollingRowIndex = iTopRow
                 End If
             End If
             Call Loading_Fim(False)
@@ -354,10 +355,9 @@ Partial Public Class frm_Pedidos_Itens
                 If Numero_Casas_Decimais_Vl_Unitario > 0 Then
                     dgv_Detalhamento.Columns("VL_UNITARIO").DefaultCellStyle.Format = "n" & Numero_Casas_Decimais_Vl_Unitario
                 End If
-                ' This read sits outside the RecordCount check. With no filial row it raises and
-                ' the Catch ends the sub, after the defaults and formats above are already
-                ' applied. A null or non-numeric code keeps the previous default warehouse.
-                If IsNumeric(.Fields.Item("CD_ALMOXARIFADO_PADRAO").Value) = True Then
+                ' With no filial row this read is skipped and the previous default warehouse
+                ' stays. A null or non-numeric code keeps the previous default warehouse.
+                If .RecordCount > 0 AndAlso IsNumeric(.Fields.Item("CD_ALMOXARIFADO_PADRAO").Value) = True Then
                     Cod_Almoxarifado_Padrao = .Fields.Item("CD_ALMOXARIFADO_PADRAO").Value
                     Ds_Almoxarifado_Padrao = .Fields.Item("DS_ALMOXARIFADO_PADRAO").Value
                 End If
