@@ -90,6 +90,7 @@ Partial Public Class frm_Pedidos_Itens
 
                     If Not Funcoes.Get_Produto_Autorizado(ed_Cliente.Text, txt_Produto.Text, txt_Produto, Me) Then
                         rsMaterial.Close()
+                        Procedures.Loading_Fim()
                         Exit Sub
                     End If
 
@@ -107,6 +108,7 @@ Partial Public Class frm_Pedidos_Itens
                         lbl_Produto.Text = ""
                         rsMaterial.Close()
                         rsMaterial = Nothing
+                        Procedures.Loading_Fim()
                         Exit Sub
                     End If
 
@@ -248,6 +250,7 @@ Partial Public Class frm_Pedidos_Itens
                                 rsEntidadeDadosAdicionais = Nothing
                                 rsMaterial.Close()
                                 rsMaterial = Nothing
+                                Procedures.Loading_Fim()
                                 Exit Sub
                             End If
 
