@@ -52,10 +52,9 @@ Partial Public Class frm_Pedidos_Itens
                     If X_Permitir_Desconto_Condicao_Especial_Superior_Usuario = True Then
                         If Trim(lbl_Desconto_especial.Text) <> "" Then
                             ' The payment-method validation is skipped only when the special
-                            ' discount is above zero and the on-screen percentage does not exceed
-                            ' it. That percentage is recomputed from the new amount only further
-                            ' below.
-                            If lbl_Desconto_especial.Text > 0 And CDbl(txt_PrDesconto.Text) <= CDbl(lbl_Desconto_especial.Text) Then
+                            ' discount is above zero and the percentage of the new amount does not
+                            ' exceed it.
+                            If lbl_Desconto_especial.Text > 0 And If(CDbl(ed_VlTotal.Text) = 0, 0.0, CDbl(txt_VlDesconto.Text) / CDbl(ed_VlTotal.Text) * 100) <= CDbl(lbl_Desconto_especial.Text) Then
                                 'Nao faz nada
                             Else
                                 Valida_VlDesconto_Forma_Pagamento()
