@@ -451,7 +451,7 @@ Partial Public Class frm_Pedidos_Itens
         Dim loteValido As Boolean
 
         ' Passes without any check when stock validation is off or the product has no lot control.
-        If Not X_Valida_Estoque OrElse Not _loteServico.UsaControleLote(CInt(txt_Produto.Text)) Then
+        If Not X_Valida_Estoque OrElse Not _loteServico.UsaControleLote(CInt(If(String.IsNullOrEmpty(txt_Produto.Text), "0", txt_Produto.Text))) Then
             loteValido = True
         Else
             ' Blank fields become "0", so the CInt and CDec conversions below do not fail on empty
