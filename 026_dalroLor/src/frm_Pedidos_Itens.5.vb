@@ -656,8 +656,6 @@ Partial Public Class frm_Pedidos_Itens
 
                     .Fields("DT_ATUALIZACAO").Value = Busca_DataHora_Servidor(4)
 
-                    Call Deleta_Dados("TBL_PEDIDOS_ITENS_CONTROLE_ENTREGA", "(CD_PEDIDO = " & .Fields("CD_PEDIDO").Value & ") AND (CD_ITEM = " & .Fields("CD_ITEM").Value & ")")
-
                     If Metragem.Atualizar = True Then
 
                         If IsNumeric(Metragem.Quantidade) Then
@@ -702,6 +700,7 @@ Partial Public Class frm_Pedidos_Itens
 
                     If String.IsNullOrWhiteSpace(codigoNatureza) Then
                         txt_CME.Text = CStr(If(_reformaTributariaServico.BuscarNatureza(ed_Cliente.Text, Codigo_Filial, txt_Produto.Text), ""))
+                        codigoNatureza = txt_CME.Text
                     End If
 
                     Dim classificacao As ClassificacaoTributaria = _classificacaoTributariaServico.ObterClassificacaoTributaria(codigoNatureza)
@@ -712,6 +711,8 @@ Partial Public Class frm_Pedidos_Itens
                     End If
 
                     .Update()
+
+                    Call Deleta_Dados("TBL_PEDIDOS_ITENS_CONTROLE_ENTREGA", "(CD_PEDIDO = " & .Fields("CD_PEDIDO").Value & ") AND (CD_ITEM = " & .Fields("CD_ITEM").Value & ")")
 
                     If controlarLiberacaoDesconto Then
                         CnBanco.Execute(String.Format("UPDATE TBL_PEDIDOS Set CD_USUARIO_AUTORIZOU_DESCONTO = NULL WHERE CD_PEDIDO =  {0} ", .Fields("CD_PEDIDO").Value))
