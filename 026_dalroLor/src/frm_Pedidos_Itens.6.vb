@@ -47,6 +47,8 @@ Partial Public Class frm_Pedidos_Itens
         Dim Rst_Descontos As ADODB.Recordset = Nothing
         Try
 
+            lbl_Desconto_especial.Text = ""
+
             If Not IsNumeric(txt_Produto.Text) Then Exit Sub
             If Not IsNumeric(frm_Pedidos.txt_Cliente.Text) Then Exit Sub
 
