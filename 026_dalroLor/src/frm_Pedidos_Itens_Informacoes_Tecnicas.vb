@@ -400,7 +400,7 @@ Public Class frm_Pedidos_Itens_Informacoes_Tecnicas
                 Call Cancelar()
             ElseIf e.KeyCode = Cd_InfoTab And e.Shift = 0 Then
                 e.Handled = False
-                Call Informacao_Tabelas(Me, "TBL_LAUDO_ANALISE_CARACTERISTICAS_QUIMICAS", "SEL_PEDIDOS_ITENS_INFORMACOES_TECNICAS")
+                Call Informacao_Tabelas(Me, "TBL_PEDIDOS_ITENS_INFORMACOES_TECNICAS", "SEL_PEDIDOS_ITENS_INFORMACOES_TECNICAS")
             ElseIf e.KeyCode = Cd_Sair And e.Shift = 0 Then
                 e.Handled = False
                 Me.Close()
@@ -438,7 +438,7 @@ Public Class frm_Pedidos_Itens_Informacoes_Tecnicas
             Application.DoEvents()
             X_Finalizacao = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Name, "X_FINALIZACAO", "TBL_STATUS_GLOBAL", "CD_STATUS = " & Val(frm_Pedidos.txt_Status.Text), "", "")
             If X_Finalizacao = True Then
-                Codigo_Pesquisado = 1
+                Codigo_Pesquisado = ed_Pedido.Text
                 Call Localizar()
             End If
             Me.WindowState = FormWindowState.Maximized
