@@ -1283,13 +1283,14 @@ Public Class frm_Pedidos_Itens_Numero_Serie
 
             Select Case frm_Nome
 
-                ' When called from the order screen with an item to show, the form loads that item
-                ' and returns at once. On this path maximizing and the finalization status read
-                ' below are skipped, so X_Finalizacao keeps its False default.
+                ' When called from the order screen with an item to show, the form loads that item,
+                ' reads the finalization status and returns at once. On this path maximizing is
+                ' skipped.
                 Case "CHAMOU_CADASTRO"
 
                     If Codigo_Pesquisado > 0 Then
                         Localizar()
+                        X_Finalizacao = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "X_FINALIZACAO", "TBL_STATUS_GLOBAL", "CD_STATUS = " & CLng(frm_Pedidos.txt_Status.Text), "", "")
                         Exit Sub
                     End If
 
@@ -1320,6 +1321,8 @@ Public Class frm_Pedidos_Itens_Numero_Serie
                 Codigo_Pesquisado = 1
 
                 Localizar()
+                ' With no serial yet, Localizar finds no row and leaves the insert mode of Load.
+                If btn_Salvar.Enabled Then Controla_Botoes(4)
             End If
         Catch ex As Exception
             Trata_Erros(ex.Message & ControlChars.NewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
