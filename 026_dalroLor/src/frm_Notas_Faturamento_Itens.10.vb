@@ -150,8 +150,8 @@ Partial Public Class frm_Notas_Faturamento_Itens
             TabelaItens.DataMember = ds_End.Tables("SEL_NOTAS_FATURAMENTO_ITENS").TableName
 
             dgv_Detalhamento.DataSource = TabelaItens
-            ' Linha_Atual and iTopRow must be valid indexes for the reloaded grid; an out-of-range
-            ' value throws, and the error goes to Trata_Erros before Loading_Fim runs.
+            ' Linha_Atual and iTopRow restore the selected row and scroll position. A saved row past
+            ' the end selects the last row, and an iTopRow past the end is not applied.
             If dgv_Detalhamento.RowCount = 0 Then
                 st_Status.Text = "Nenhum Registro Localizado."
                 ' Reset so the next reload does not try to select a row that no longer exists.
@@ -159,13 +159,14 @@ Partial Public Class frm_Notas_Faturamento_Itens
             ElseIf dgv_Detalhamento.RowCount > 0 Then
 
                 dgv_Detalhamento.ClearSelection()
+                If Linha_Atual >= dgv_Detalhamento.RowCount Then Linha_Atual = dgv_Detalhamento.RowCount - 1
                 If Linha_Atual >= 0 Then
                     dgv_Detalhamento.Rows(0).Selected = False
 
                     dgv_Detalhamento.Rows(Linha_Atual).Selected = True
                     dgv_Detalhamento.Rows(Linha_Atual).Cells(0).Selected = True
 
-                    dgv_Detalhamento.FirstDisplayedScrollingRowIndex = iTopRow
+                    If iTopRow < dgv_Detalhamento.RowCount Then dgv_Detalhamento.FirstDisplayedScrollingRowIndex = iTopRow
                 End If
             End If
             Loading_Fim(False)

@@ -104,11 +104,12 @@ Partial Public Class frm_Outras_Notas_Itens
                 Linha_Atual = 0
             ElseIf dgv_Detalhamento.RowCount > 0 Then
                 dgv_Detalhamento.ClearSelection()
+                If Linha_Atual >= dgv_Detalhamento.RowCount Then Linha_Atual = dgv_Detalhamento.RowCount - 1
                 If Linha_Atual >= 0 Then
                     dgv_Detalhamento.Rows(0).Selected = False
                     dgv_Detalhamento.Rows(Linha_Atual).Selected = True
                     dgv_Detalhamento.Rows(Linha_Atual).Cells(0).Selected = True
-                    dgv_Detalhamento.FirstDisplayedScrollingRowIndex = iTopRow
+                    If iTopRow < dgv_Detalhamento.RowCount Then dgv_Detalhamento.FirstDisplayedScrollingRowIndex = iTopRow
                 End If
             End If
             Call Loading_Fim(False)
