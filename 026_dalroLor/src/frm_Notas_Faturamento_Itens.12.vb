@@ -115,14 +115,15 @@ Partial Public Class frm_Notas_Faturamento_Itens
                         txt_Aliquota_ICMS.Text = CodigoCenarioFiscal
                     End If
                 Else
-                    ' The interstate rate comes from the invoice's state view, keyed by the
-                    ' invoice code on the parent form.
+                    ' The rate comes from the invoice's state view, keyed by the invoice code on
+                    ' the parent form: the interstate rate for a contributor, the internal rate
+                    ' for a non-contributor.
                     st_Status.Text = "Aguarde... Pesquisando Aliquota Fora UF Filial."
                     Application.DoEvents()
                     If Nr_Gera_ICMS = 1 Then
                         txt_Aliquota_ICMS.Text = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Name, "AL_ICMS_FORA", "SEL_PESQUISA_UF_CLIENTE_NOTA_FATURAMENTO", "CD_LANCAMENTO = " & CLng(frm_Notas_Faturamento.lbl_Cod.Text), "", "")
                     Else
-                        txt_Aliquota_ICMS.Text = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Name, "AL_ICMS_FORA", "SEL_PESQUISA_UF_CLIENTE_NOTA_FATURAMENTO", "CD_LANCAMENTO = " & CLng(frm_Notas_Faturamento.lbl_Cod.Text), "", "")
+                        txt_Aliquota_ICMS.Text = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Name, "AL_ICMS_DENTRO", "SEL_PESQUISA_UF_CLIENTE_NOTA_FATURAMENTO", "CD_LANCAMENTO = " & CLng(frm_Notas_Faturamento.lbl_Cod.Text), "", "")
                     End If
                 End If
             End If
