@@ -255,10 +255,9 @@ Partial Public Class frm_Notas_Faturamento_Itens
             If Not X_Editou Then
                 If X_Permitir_Desconto_Condicao_Especial_Superior_Usuario Then
                     If Trim(lbl_Desconto_especial.Text) <> "" Then
-                        ' This compares the percentage still in txt_PrDesconto, not the new value,
-                        ' because the percentage is recomputed from the value only after these
-                        ' checks.
-                        If CDbl(lbl_Desconto_especial.Text) > 0 And CDbl(txt_PrDesconto.Text) <= CDbl(lbl_Desconto_especial.Text) Then
+                        ' This compares the percentage of the new value, as the percentage field
+                        ' is recomputed from the value only after these checks.
+                        If CDbl(lbl_Desconto_especial.Text) > 0 And If(CDbl(ed_VlTotal.Text) = 0, 0.0, CDbl(txt_VlDesconto.Text) / CDbl(ed_VlTotal.Text) * 100) <= CDbl(lbl_Desconto_especial.Text) Then
 
                         Else
                             Valida_VlDesconto_Forma_Pagamento()

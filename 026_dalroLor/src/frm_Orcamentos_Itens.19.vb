@@ -521,7 +521,7 @@ Partial Public Class frm_Orcamentos_Itens
 
                 If X_Permitir_Desconto_Condicao_Especial_Superior_Usuario = True Then
                     If Trim(lbl_Desconto_especial.Text) <> "" Then
-                        If lbl_Desconto_especial.Text > 0 And CDbl(txt_PrDesconto.Text) <= CDbl(lbl_Desconto_especial.Text) Then
+                        If lbl_Desconto_especial.Text > 0 And If(CDbl(ed_VlTotal.Text) = 0, 0.0, CDbl(txt_VlDesconto.Text) / CDbl(ed_VlTotal.Text) * 100) <= CDbl(lbl_Desconto_especial.Text) Then
                         Else
                             Valida_VlDesconto_Forma_Pagamento()
                         End If
