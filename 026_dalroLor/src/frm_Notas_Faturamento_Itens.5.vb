@@ -550,6 +550,7 @@ Partial Public Class frm_Notas_Faturamento_Itens
                 Dim codigoCME = txt_CME.Text
                 If String.IsNullOrWhiteSpace(codigoCME) Then
                     txt_CME.Text = _reformaTributariaServico.BuscarNatureza(ed_Cliente.Text, Variaveis.Codigo_Filial, txt_Produto.Text).Value
+                    codigoCME = txt_CME.Text
                 End If
 
                 Dim classificacaoTributaria As ClassificacaoTributaria = _classificacaoTributariaServico.ObterClassificacaoTributaria(codigoCME)

@@ -460,10 +460,10 @@ Partial Public Class frm_Outras_Notas_Itens
                 ' and product.
                 If String.IsNullOrWhiteSpace(codigoNatureza) Then
                     txt_CME.Text = _reformaTributariaServico.BuscarNatureza(ed_Entidade.Text, Codigo_Filial, txt_Produto.Text).Value
+                    codigoNatureza = txt_CME.Text
                 End If
 
-                ' Only the classification lookup uses codigoNatureza, the value read before the
-                ' fallback above.
+                ' The classification lookup uses the nature typed or just found above.
                 Dim classificacao As ClassificacaoTributaria = _classificacaoTributariaServico.ObterClassificacaoTributaria(codigoNatureza)
 
                 ' Without a classification, the CST and classification columns are left as they
