@@ -339,6 +339,7 @@ Partial Public Class frm_Orcamentos_Itens
             ' condition in effect.
             X_Produto_Condicao_Especial = False
             Vl_Unitario_Condicao_Especial = 0
+            lbl_Desconto_especial.Text = ""
 
             If Not IsNumeric(txt_Produto.Text) Then
                 Exit Sub

@@ -459,6 +459,8 @@ Partial Public Class frm_Ordem_Servico_Produtos
         Dim rst As ADODB.Recordset = Nothing
         Try
 
+            lbl_Desconto_especial.Text = ""
+
             If Not IsNumeric(txt_Produto.Text) Then Exit Sub
             If Not IsNumeric(ed_Fornecedor.Text) Then Exit Sub
 
@@ -482,7 +484,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
             End If
 
             ' Without a payment method from either lookup there is no condition to search, so the
-            ' label is left untouched.
+            ' label stays empty.
             If IsNumeric(Cd_Forma_Pagamento_tbl_Entidades_Condicoes_Especiais) = False Then Exit Sub
 
             rst = New ADODB.Recordset
@@ -504,8 +506,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
                                      ssql)
                 ssql = String.Empty
 
-                ' When no level matches, lbl_Desconto_especial is not changed and keeps its
-                ' previous value.
+                ' When no level matches, lbl_Desconto_especial stays empty.
                 If .RecordCount > 0 Then
 
                     lbl_Desconto_especial.Text = .Fields.Item("PR_DESCONTO").Value
