@@ -249,11 +249,12 @@ Partial Public Class frm_Pre_Venda_Itens
             Dim ls_Carteira As String = ""
 
             ' The minimum order value is checked only when there are items, and a minimum of 0
-            ' disables the check. A total below the minimum blocks closing.
+            ' (or no wallet, or no minimum set) disables the check. A total below the minimum
+            ' blocks closing.
             If dgv_Detalhamento.RowCount > 0 Then
                 ' Validar Pre_Venda_itens Para Valor Minimo - Carteira
-                ls_Carteira = Busca_Campo_Tabela(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, "VL_MINIMO_PEDIDOS", "TBL_FINANCEIRO_CARTEIRA", "CD_CARTEIRA = " & CLng(frm_Pre_Venda.txt_Carteira.Text).ToString(), "", "")
-                If CDbl(ls_Carteira) > 0 Then
+                If IsNumeric(frm_Pre_Venda.txt_Carteira.Text) Then ls_Carteira = Busca_Campo_Tabela(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, "VL_MINIMO_PEDIDOS", "TBL_FINANCEIRO_CARTEIRA", "CD_CARTEIRA = " & CLng(frm_Pre_Venda.txt_Carteira.Text).ToString(), "", "")
+                If IsNumeric(ls_Carteira) AndAlso CDbl(ls_Carteira) > 0 Then
                     If CDbl(ed_TotalVl_Produtos.Text) < CDbl(ls_Carteira) Then
                         MsgBox("Valor Total da Pré-Venda é Inferior ao Mínimo Configurado para a Carteira Atual." & vbNewLine &
                                "Verifique o Total da Pré-Venda!", MsgBoxStyle.Critical, My.Application.Info.Title)
