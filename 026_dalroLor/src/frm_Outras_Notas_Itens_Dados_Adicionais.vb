@@ -777,6 +777,8 @@ Public Class frm_Outras_Notas_Itens_Dados_Adicionais
             ' Localizar first clears the screen with Type_Cast and only then reloads the header.
             ' lbl_ID is read into Codigo_Pesquisado before it is cleared.
             Call Localizar()
+            ' Localizar ends in edit mode, so the "before" image for the change log is taken here.
+            Vetor_Dados_Anterior = Carrega_Vetor_Dados_Tela(Me)
         Catch Ex As Exception
             Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name,
                              Me.Name, Nothing)
