@@ -88,7 +88,7 @@ Partial Public Class frm_Pedidos_Rapido
 
                     Do While Not rst_Produtos.EOF
                         If X_Gravar_OBS_Item_Ordem_Producao Then
-                            ObsItem = rst_Produtos.Fields("DS_OBS").Value
+                            ObsItem = rst_Produtos.Fields("DS_OBS").Value & ""
                         End If
 
                         If Me._exibirNomeVendaProdutoNfe Then
