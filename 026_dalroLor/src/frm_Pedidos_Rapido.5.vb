@@ -372,6 +372,7 @@ Partial Public Class frm_Pedidos_Rapido
 
             If Not IsNumeric(lbl_Cod.Text) Then
                 lbl_Cod.Text = TbPedidos.Fields("CD_PEDIDO").Value
+                Me.txt_Codigo.Text = lbl_Cod.Text
             End If
 
             'Recalcular FCP itens do pedido
