@@ -228,6 +228,7 @@ Partial Public Module Funcoes
             End With
             rAux = Nothing
         Catch Ex As Exception
+            Tem_Estoque = False
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, "", Nothing)
         End Try
         Return Tem_Estoque
