@@ -202,7 +202,7 @@ Partial Public Class frm_Pre_Venda
                     sSql = String.Empty
 
                     If .RecordCount > 0 Then
-                        CD_SUBGRUPO = .Fields("CD_SUBGRUPO").Value
+                        If Not IsDBNull(.Fields("CD_SUBGRUPO").Value) Then CD_SUBGRUPO = .Fields("CD_SUBGRUPO").Value
 
                         If Ds_UF_Entidade = Ds_UF_Filial Then
                             If IsNumeric(.Fields("CD_CME_DUF").Value) = True Then
