@@ -228,7 +228,7 @@ Partial Public Class frm_Pedidos_Balcao
             ' rounds, so 2,6 becomes 3.
             If X_Unidade_Inteira = True Then
                 Me.txt_NrQuantidade.Text = Format(CDbl(Me.txt_NrQuantidade.Text), "#0")
-                If Me.ActiveControl.Name = txt_NrQuantidade.Name Then
+                If Me.ActiveControl IsNot Nothing AndAlso Me.ActiveControl.Name = txt_NrQuantidade.Name Then
                     ' Rewriting Text moves the caret, so Shift+End reselects from the caret to the
                     ' end when the user is still in the quantity box.
                     SendKeys.Send("+{END}")
