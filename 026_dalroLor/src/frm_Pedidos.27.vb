@@ -152,10 +152,7 @@ Partial Public Class frm_Pedidos
                 ' right after the sales invoice.
                 If Trim(st_Nota_Fatura) <> "" Then st_Mensagem &= vbNewLine & st_Nota_Fatura
                 If Trim(st_Requisicao) <> "" Then st_Mensagem &= vbNewLine & st_Requisicao
-                ' This prefix is placed in front of text that already has its own labels. For
-                ' example, the line reads "Lançamento em Notas Emitidas Nr.: Outras Notas Nr.: 55
-                ' Lançamento Nr.: 7".
-                If Trim(st_Nota_Emitida) <> "" Then st_Mensagem &= vbNewLine & "Lançamento em Notas Emitidas Nr.: " & st_Nota_Emitida
+                If Trim(st_Nota_Emitida) <> "" Then st_Mensagem &= vbNewLine & st_Nota_Emitida
                 If Trim(st_Orcamento) <> "" Then st_Mensagem &= vbNewLine & st_Orcamento
                 If Trim(st_Ordem_Producao) <> "" Then st_Mensagem &= vbNewLine & st_Ordem_Producao
                 If Trim(st_Carga) <> "" Then st_Mensagem &= vbNewLine & st_Carga
