@@ -224,6 +224,7 @@ Partial Public Class frm_Pedidos_Balcao
 
                     ' Primeiro, verifica se o produto é um serviço.
                     If MsgBox("Confirma Remover Produto " & dgv_Detalhamento.CurrentRow.Cells(2).Value & " ?", vbQuestion + vbYesNo, My.Application.Info.Title) = vbNo Then
+                        frm_Principal.st_Status.Text = "Pronto."
                         Exit Sub
                     End If
 
@@ -263,6 +264,7 @@ Partial Public Class frm_Pedidos_Balcao
                 Else
                     ' Caso o item seja um serviço, exclui somente da tabela TBL_PEDIDOS_SERVICOS.
                     If MsgBox("Confirma Remover Serviço " & dgv_Detalhamento.CurrentRow.Cells(2).Value & " ?", vbQuestion + vbYesNo, My.Application.Info.Title) = vbNo Then
+                        frm_Principal.st_Status.Text = "Pronto."
                         Exit Sub
                     End If
 
@@ -280,6 +282,7 @@ Partial Public Class frm_Pedidos_Balcao
                 ReordenarCodigoItens("TBL_PEDIDOS_SERVICOS", $"CD_PEDIDO = {lbl_Cod.Text}")
 
             Else
+                frm_Principal.st_Status.Text = "Pronto."
                 Exit Sub
             End If
 
