@@ -189,7 +189,7 @@ Partial Public Class frm_Orcamentos_Balcao
 
         If txt_VlDesconto_Item.Text > 0 And txt_PrDesconto_Item.Text <= 0 Then Nr_Indicador_Desconto = 1
 
-        txt_PrDesconto_Item.Text = Format((txt_VlDesconto_Item.Text / ed_VlTotal.Text) * 100, "Standard")
+        txt_PrDesconto_Item.Text = Format(If(CDbl(ed_VlTotal.Text) = 0, 0.0, (txt_VlDesconto_Item.Text / ed_VlTotal.Text) * 100), "Standard")
 
         lbl_PrDesconto_Cascata_Item.Text = 0
 
