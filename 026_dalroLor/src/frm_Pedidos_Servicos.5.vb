@@ -111,13 +111,13 @@ Partial Public Class frm_Pedidos_Servicos
             ImpostoDoPedido.Empresa = CInt(Variaveis.Codigo_Empresa)
             ImpostoDoPedido.Filial = CInt(Variaveis.Codigo_Filial)
             ImpostoDoPedido.Pedido = Convert.ToInt32(ed_Pedido.Text)
-            ImpostoDoPedido.Item = Convert.ToInt32(txt_Servico.Text)
 
             If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) Then
                 MsgBox("Existem Campos que ainda não Foram Válidados. Favor Corrigir!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                 Seta_Foco_Erro(frm_Principal.ErrorProvider, Me)
                 Exit Sub
             End If
+            ImpostoDoPedido.Item = Convert.ToInt32(txt_Servico.Text)
 
             If Not txt_Motivo_VlUnitario.Visible Then
                 If Not Get_Valor_Minimo_Venda() Then
