@@ -153,10 +153,10 @@ Partial Public Class frm_Pedidos_Servicos
     ''' raises an error, which is reported, and an empty string is returned.
     ''' </summary>
     Private Function Busca_UF_Cliente() As String
+        Dim Tabela As New ADODB.Recordset
         Try
             st_Status.Text = "Aguarde... Buscando UF Cliente."
             Application.DoEvents()
-            Dim Tabela As New ADODB.Recordset
             Dim Comando_SQL As String
             With Tabela
                 .ActiveConnection = CnBanco
@@ -173,6 +173,8 @@ Partial Public Class frm_Pedidos_Servicos
         Catch Ex As Exception
             Trata_Erros(Ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
             Busca_UF_Cliente = ""
+        Finally
+            Fechar_Recordset(Tabela)
         End Try
 
     End Function
@@ -183,10 +185,10 @@ Partial Public Class frm_Pedidos_Servicos
     ''' form for the comparison in Busca_Natureza to hold.
     ''' </summary>
     Private Function Busca_UF_Filial() As String
+        Dim Tabela As New ADODB.Recordset
         Try
             st_Status.Text = "Aguarde... Buscando UF Filial."
             Application.DoEvents()
-            Dim Tabela As New ADODB.Recordset
             Dim Comando_SQL As String
             With Tabela
                 .ActiveConnection = CnBanco
@@ -203,6 +205,8 @@ Partial Public Class frm_Pedidos_Servicos
         Catch Ex As Exception
             Trata_Erros(Ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
             Busca_UF_Filial = ""
+        Finally
+            Fechar_Recordset(Tabela)
         End Try
 
     End Function
@@ -284,6 +288,7 @@ Partial Public Class frm_Pedidos_Servicos
                             End If
                         End If
                     End If
+                    Fechar_Recordset(Tabela)
                     Tabela = Nothing
 
                 End With
@@ -324,6 +329,7 @@ Partial Public Class frm_Pedidos_Servicos
                             End If
                         End If
                     End If
+                    Fechar_Recordset(Tb_Subgupo_CME)
                     Tb_Subgupo_CME = Nothing
                 End With
             End If
