@@ -350,17 +350,19 @@ Partial Public Class frm_Pedidos_Servicos
                 End If
             End If
 
-            ' This runs on every path that reaches it. ed_Pedido and txt_Servico must hold
-            ' integers here, or Convert.ToInt32 throws into the handler.
-            ImpostoDoPedido.Empresa = Codigo_Empresa
-            ImpostoDoPedido.Filial = Codigo_Filial
-            ImpostoDoPedido.Pedido = Convert.ToInt32(ed_Pedido.Text)
-            ImpostoDoPedido.Item = Convert.ToInt32(txt_Servico.Text)
+            ' This runs when txt_Servico holds a number; a search left without a choice clears
+            ' it, and then the ISS rate is left as it is. ed_Pedido must hold an integer here.
+            If IsNumeric(txt_Servico.Text) Then
+                ImpostoDoPedido.Empresa = Codigo_Empresa
+                ImpostoDoPedido.Filial = Codigo_Filial
+                ImpostoDoPedido.Pedido = Convert.ToInt32(ed_Pedido.Text)
+                ImpostoDoPedido.Item = Convert.ToInt32(txt_Servico.Text)
 
-            ' ObterValorISS is called only after company, branch, order and item are set.
-            ImpostoDoPedido.ISS = ImpostoDoPedido.ObterValorISS()
+                ' ObterValorISS is called only after company, branch, order and item are set.
+                ImpostoDoPedido.ISS = ImpostoDoPedido.ObterValorISS()
 
-            txt_AliquotaISS.Text = ImpostoDoPedido.ISS
+                txt_AliquotaISS.Text = ImpostoDoPedido.ISS
+            End If
 
             Formata_Campos()
 
