@@ -28,7 +28,7 @@ Partial Public Class frm_PesqEntidades
 
             StrSQL = "(CD_ENTIDADE > 0)"
 
-            If Trim(txt_Texto.Text) = "" Then
+            If Trim(txt_Texto.Text) = "" OrElse cmb_Metodo.SelectedIndex = 2 Then
             Else
 
                 Select Case cmb_Campos.SelectedIndex
@@ -502,7 +502,7 @@ Partial Public Class frm_PesqEntidades
 
                 End If
 
-                StrSQL_Pesquisa = "SELECT FT.RANK, E.* FROM SEL_ENTIDADES_PESQUISA_FULL_TEXT E JOIN FREETEXTTABLE(SEL_ENTIDADES_PESQUISA_FULL_TEXT, *, '" & txt_Texto.Text & "') FT ON E.CD_ENTIDADE = FT.[KEY] ORDER BY FT.RANK DESC"
+                StrSQL_Pesquisa = "SELECT FT.RANK, E.* FROM SEL_ENTIDADES_PESQUISA_FULL_TEXT E JOIN FREETEXTTABLE(SEL_ENTIDADES_PESQUISA_FULL_TEXT, *, '" & txt_Texto.Text & "') FT ON E.CD_ENTIDADE = FT.[KEY] WHERE E.CD_ENTIDADE IN (SELECT CD_ENTIDADE FROM DBO.SEL_ENTIDADES WHERE (" & StrSQL & ")) ORDER BY FT.RANK DESC"
 
             Else
 
