@@ -213,6 +213,7 @@ Partial Public Class frm_Orcamentos_Servicos
     End Sub
 
     Private Sub txt_obra_Validating(sender As Object, e As CancelEventArgs) Handles txt_obra.Validating
+        Dim Rst As Recordset = Nothing
         Try
             ' Same rules as the department lookup: txt_DescCampo skips it, non-numeric text clears
             ' it, and a code with no row keeps focus.
@@ -221,7 +222,7 @@ Partial Public Class frm_Orcamentos_Servicos
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Obra."
                 Application.DoEvents()
 
-                Dim Rst As Recordset = New Recordset
+                Rst = New Recordset
 
                 With Rst
                     .ActiveConnection = CnBanco
@@ -249,6 +250,8 @@ Partial Public Class frm_Orcamentos_Servicos
         Catch ex As Exception
             Trata_Erros(ex.Message + vbCrLf + _
                         "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            Fechar_Recordset(Rst)
         End Try
     End Sub
 

@@ -529,6 +529,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
     ''' unknown code keeps focus.
     ''' </summary>
     Private Sub txt_obra_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_obra.Validating
+        Dim Rst_Pesquisa As ADODB.Recordset = Nothing
         Try
 
             If txt_obra.Text = Variaveis.txt_DescCampo Then Exit Sub
@@ -538,7 +539,7 @@ Partial Public Class frm_Ordem_Servico_Produtos
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Obra."
                 Application.DoEvents()
 
-                Dim Rst_Pesquisa As New ADODB.Recordset
+                Rst_Pesquisa = New ADODB.Recordset
                 With Rst_Pesquisa
                     .ActiveConnection = ConexaoBd.CnBanco
                     .CursorLocation = 3
@@ -566,6 +567,8 @@ Partial Public Class frm_Ordem_Servico_Produtos
 
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            Fechar_Recordset(Rst_Pesquisa)
         End Try
     End Sub
 
