@@ -169,7 +169,7 @@ Public Class frm_Pesq_Eventos
                         For intctrl = 0 To dgv_Pesquisa.RowCount - 1
                             If dgv_Pesquisa.Rows(intctrl).Selected = True Then
                                 frm_Rel_Cadastros.txt_Evento.Text = frm_Rel_Cadastros.txt_Evento.Text & dgv_Pesquisa.Rows(intctrl).Cells("CD_EVENTO").Value & ";"
-                                frm_Rel_Cadastros.txt_Evento.Text = "SELEÇÃO MULTIPLA"
+                                frm_Rel_Cadastros.lbl_Evento.Text = "SELEÇÃO MULTIPLA"
                             End If
                         Next
 
