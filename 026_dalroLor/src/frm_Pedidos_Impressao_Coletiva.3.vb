@@ -28,9 +28,9 @@ Partial Public Class frm_Pedidos_Impressao_Coletiva
             'Data de: Emissao
             If IsDate(txt_DtFinal_Emissao.Text) = True Then
                 ' This filter is added only when the final date parses. A blank or invalid initial
-                ' date leaves the range open at the start. Both dates
-                ' are written as yyyy-MM-dd so the text does not depend on the Windows regional
-                ' settings. BETWEEN includes both ends.
+                ' date leaves the range open at the start. Both dates are written as yyyy-MM-dd so
+                ' the text does not depend on the Windows regional settings. BETWEEN includes both
+                ' ends.
                 If IsDate(txt_DtInicial_Emissao.Text) = True Then
                     vcsqlWhere = vcsqlWhere & " AND (DT_EMISSAO BETWEEN " &
                     "CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial_Emissao.Text), "yyyy-MM-dd") & "', 102) AND " &
