@@ -271,21 +271,19 @@ Public Class frm_Pedidos_Desconto_Cascata
             Dim Vl_Maximo_Autorizado_Desconto As Decimal = Forma_Pagto.ValorMaximoDescontoPeloPercentual(Vl_Total_Produtos)
             Dim Vl_Desconto As Decimal = Math.Round(Vl_Total_Produtos - Math.Round(CDbl(Vl_Total), 2), 2)
 
-            If Forma_Pagto.Pr_Maximo_Desconto > 0 OrElse Forma_Pagto.Vl_Maximo_Desconto > 0 Then
-                If (Forma_Pagto.Pr_Maximo_Desconto > 0 OrElse Forma_Pagto.Vl_Maximo_Desconto > 0) Then
-                    If Not Forma_Pagto.ValidarDesconto(Vl_Total_Produtos, CDbl(Vl_Total)) Then
-                        If Forma_Pagto.Pr_Maximo_Desconto = 0 Then
-                            MsgBox("O Valor de Desconto Informado não Autorizado para a Forma de Pagamento Atual." & vbNewLine & "Valor Máximo de Desconto Configurado: R$ " & Format(CDbl(Forma_Pagto.Vl_Maximo_Desconto), "#,##0.00"), MsgBoxStyle.Exclamation, My.Application.Info.Title)
-                        Else
-                            MsgBox("O Percentual de Desconto Informado não Autorizado para a Forma de Pagamento Atual." & vbNewLine & "Percentual Máximo de Desconto Configurado: " & Format(CDbl(Forma_Pagto.Pr_Maximo_Desconto), "#,##0.00") & "%.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
-                        End If
+            If (Forma_Pagto.Pr_Maximo_Desconto > 0 OrElse Forma_Pagto.Vl_Maximo_Desconto > 0) Then
+                If Not Forma_Pagto.ValidarDesconto(Vl_Total_Produtos, CDbl(Vl_Total)) Then
+                    If Forma_Pagto.Pr_Maximo_Desconto = 0 Then
+                        MsgBox("O Valor de Desconto Informado não Autorizado para a Forma de Pagamento Atual." & vbNewLine & "Valor Máximo de Desconto Configurado: R$ " & Format(CDbl(Forma_Pagto.Vl_Maximo_Desconto), "#,##0.00"), MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                    Else
+                        MsgBox("O Percentual de Desconto Informado não Autorizado para a Forma de Pagamento Atual." & vbNewLine & "Percentual Máximo de Desconto Configurado: " & Format(CDbl(Forma_Pagto.Pr_Maximo_Desconto), "#,##0.00") & "%.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                    End If
 
-                        ' On refusal the shown total goes back to the undiscounted base. The Sub
-                        ' then exits without cancelling validation, so focus is not held here.
-                        If Not ObterAutorizacaoDesconto() Then
-                            ed_VlTotalNF.Text = Format(Vl_Total_Produtos, "#,##0.00")
-                            Exit Sub
-                        End If
+                    ' On refusal the shown total goes back to the undiscounted base. The Sub
+                    ' then exits without cancelling validation, so focus is not held here.
+                    If Not ObterAutorizacaoDesconto() Then
+                        ed_VlTotalNF.Text = Format(Vl_Total_Produtos, "#,##0.00")
+                        Exit Sub
                     End If
                 End If
             End If
