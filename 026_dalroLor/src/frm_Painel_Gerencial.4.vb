@@ -130,10 +130,10 @@ Partial Public Class frm_Painel_Gerencial
                             While Dt_Processamento < Dt_Pesquisa
 
                                 Dim Data_Final As Date = Dt_Processamento.AddMonths(1) 'Adicionado mais um mes na data atual
-                                ' The first day of the following month minus one day gives the
-                                ' last day of the start month. Example: 2024-01-01 gives
-                                ' 2024-02-01, minus 1 day is 2024-01-31.
-                                Data_Final = New Date(Dt_Processamento.Year, Dt_Processamento.Month, 1).AddMonths(1).AddDays(-1)
+                                ' The first day of that following month minus one day gives the
+                                ' last day of the start month. Example: 2024-01-31 gives
+                                ' 2024-02-29, then 2024-02-01, minus 1 day is 2024-01-31.
+                                Data_Final = New Date(Data_Final.Year, Data_Final.Month, 1).AddDays(-1)
 
                                 'Alterando o status do status bar
                                 mensagem = "Gerando dados mensais. Produto:  " & .Fields("CD_MATERIAL").Value & " - " & Sc & "/" & Total_Registros
