@@ -147,6 +147,9 @@ Partial Public Class frm_Outras_Notas_Parcelas
 
                     ' Atualizo a tabela Duplicata somente se tiver parcelas cadastradas.
                     Dim Cmp_Dia As String = Format(Funcoes.Calcula_Melhor_Dia(frm_Outras_Notas.txt_Entidade.Text), "00")
+                    ' The server date is read once; every instalment is stamped with it as its
+                    ' registration and update date.
+                    Dim Dt_Servidor As Date = Funcoes.Busca_DataHora_Servidor(4)
 
                     ' AbsolutePosition counts from 1, so with a remainder of N cents the first N
                     ' instalments get one extra cent each: 100.00 over 3 gives 33.34, 33.33,
@@ -229,9 +232,9 @@ Partial Public Class frm_Outras_Notas_Parcelas
                                                                                   "" & Tb_Parcelas.Fields("NUMPARC").Value & ", " & _
                                                                                   "" & Val(frm_Outras_Notas.txt_Entidade.Text) & ", " & _
                                                                                   "" & Variaveis.Codigo_Usuario & ", " & _
-                                                                                  "Format('" & Funcoes.Busca_DataHora_Servidor(4) & "', 'mm/dd/yyyy'), " & _
+                                                                                  "Format('" & Dt_Servidor & "', 'mm/dd/yyyy'), " & _
                                                                                   "" & Variaveis.Codigo_Usuario & ", " & _
-                                                                                  "Format('" & Funcoes.Busca_DataHora_Servidor(4) & "', 'mm/dd/yyyy'), " & _
+                                                                                  "Format('" & Dt_Servidor & "', 'mm/dd/yyyy'), " & _
                                                                                   "Format('" & CDate(frm_Outras_Notas.txt_DtEmissao.Text) & "', 'mm/dd/yyyy'), " & _
                                                                                   "Format('" & CDate(NewDta) & "', 'mm/dd/yyyy'), " & _
                                                                                   "Replace('" & VlParcela + MaisUmCentavo + VlRestoExistePorParcela & "', ',', '.'))")
@@ -244,9 +247,9 @@ Partial Public Class frm_Outras_Notas_Parcelas
                                                                                   "" & Tb_Parcelas.Fields("NUMPARC").Value & ", " & _
                                                                                   "" & Val(frm_Outras_Notas.txt_Entidade.Text) & ", " & _
                                                                                   "" & Variaveis.Codigo_Usuario & ", " & _
-                                                                                  "Format('" & Funcoes.Busca_DataHora_Servidor(4) & "', 'mm/dd/yyyy'), " & _
+                                                                                  "Format('" & Dt_Servidor & "', 'mm/dd/yyyy'), " & _
                                                                                   "" & Variaveis.Codigo_Usuario & ", " & _
-                                                                                  "Format('" & Funcoes.Busca_DataHora_Servidor(4) & "', 'mm/dd/yyyy'), " & _
+                                                                                  "Format('" & Dt_Servidor & "', 'mm/dd/yyyy'), " & _
                                                                                   "Format('" & CDate(frm_Outras_Notas.txt_DtEmissao.Text) & "', 'mm/dd/yyyy'), " & _
                                                                                   "Format('" & CDate(frm_Outras_Notas.txt_DtEmissao.Text).AddDays(Tb_Parcelas.Fields("DIAS").Value) & "', 'mm/dd/yyyy'), " & _
                                                                                   "Replace('" & VlParcela + MaisUmCentavo + VlRestoExistePorParcela & "', ',', '.'))")
@@ -259,9 +262,9 @@ Partial Public Class frm_Outras_Notas_Parcelas
                                                                                            "" & Tb_Parcelas.Fields("NUMPARC").Value & ", " & _
                                                                                            "" & Val(frm_Outras_Notas.txt_Entidade.Text) & ", " & _
                                                                                            "" & Variaveis.Codigo_Usuario & ", " & _
-                                                                                           "Format('" & Funcoes.Busca_DataHora_Servidor(4) & "', 'mm/dd/yyyy'), " & _
+                                                                                           "Format('" & Dt_Servidor & "', 'mm/dd/yyyy'), " & _
                                                                                            "" & Variaveis.Codigo_Usuario & ", " & _
-                                                                                           "Format('" & Funcoes.Busca_DataHora_Servidor(4) & "', 'mm/dd/yyyy'), " & _
+                                                                                           "Format('" & Dt_Servidor & "', 'mm/dd/yyyy'), " & _
                                                                                            "Format('" & CDate(frm_Outras_Notas.txt_DtEmissao.Text) & "', 'mm/dd/yyyy'), " & _
                                                                                            "Format('" & CDate(frm_Outras_Notas.txt_DtEmissao.Text).AddDays(Tb_Parcelas.Fields("DIAS").Value) & "', 'mm/dd/yyyy'), " & _
                                                                                            "Replace('" & VlParcela + MaisUmCentavo + VlRestoExistePorParcela & "', ',', '.'))")
