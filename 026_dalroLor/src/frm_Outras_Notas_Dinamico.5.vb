@@ -218,8 +218,9 @@ Partial Public Class frm_Outras_Notas_Dinamico
                         frm_Principal.st_Status.Text = "Aguarde... Atualizando Observações Venda Ordem."
                         System.Windows.Forms.Application.DoEvents()
 
-                        ' This note's remarks get the text appended after a single space, or the text
-                        ' alone when they are empty, whatever the linked invoice's remarks hold.
+                        ' This note's remarks get the text appended after a single space. When they are
+                        ' NULL, the text goes in alone if the linked invoice has no remarks, and after a
+                        ' leading space if it has.
                         If IsDBNull(.Fields("DS_OBS").Value) Then
                             ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_EMITIDAS SET DS_OBS = ISNULL(DS_OBS + ' ', '') + '" & Replace(Ds_Entidade, "'", "''") &
                                                       "'           WHERE (CD_NOTA = " & Cod_Lancamento_NF & ")")
