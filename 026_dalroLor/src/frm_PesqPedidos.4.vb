@@ -14,6 +14,8 @@ Partial Public Class frm_PesqPedidos
                 First_Select = False
 
                 If dgv_Pesquisa.RowCount <= 0 Then
+                    Call Loading_Fim()
+                    First_Select = True
                     Exit Sub
                 End If
 
