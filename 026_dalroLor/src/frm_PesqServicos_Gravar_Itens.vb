@@ -275,8 +275,8 @@ Public Class frm_PesqServicos_Gravar_Itens
 
     ''' <summary>
     ''' This has two modes. With X_Sem_Registro False, it appends a NOT IN clause to Filtro. With
-    ''' True, it replaces Filtro and shows the "already entered" or "not found" message. Nothing is
-    ''' excluded when Variaveis.X_Permitir_Item_Duplicado is set. For callers not listed,
+    ''' True, it turns that clause into IN and shows the "already entered" or "not found" message.
+    ''' Nothing is excluded when Variaveis.X_Permitir_Item_Duplicado is set. For callers not listed,
     ''' dgv_Registro stays an empty grid, so only Cod_Item_Ocultar counts.
     ''' </summary>
     Private Sub Verifica_Item_Duplicado_Gravar_Item(X_Sem_Registro As Boolean, ByRef Filtro As String)
@@ -323,33 +323,19 @@ Public Class frm_PesqServicos_Gravar_Itens
                     Select Case frm_Chamou_Pesquisa
                         Case "frm_Ordem_Servico_Servicos"
                             dgv_Registro = frm_Ordem_Servico_Servicos.dgv_Detalhamento
-                            ' This changes the shared Ds_Tabela_Pesquisa field. Pesquisar sets it
-                            ' again before its next query.
-                            Ds_Tabela_Pesquisa = "TBL_ORDEM_SERVICO_SERVICOS"
                     End Select
 
                     If dgv_Registro.RowCount > 0 Or Cod_Item_Ocultar <> "" Then
 
-                        ' This replaces the whole filter, so the count ignores the text criteria
-                        ' and checks only the exclusion list.
-                        Filtro = " (CD_MATERIAL NOT IN("
-
-                        If Cod_Item_Ocultar <> "" Then           'ITENS LANÇADOS NA SESSÃO ATUAL
-                            Filtro += Cod_Item_Ocultar
-                        End If
-
-                        For X As Int64 = 0 To dgv_Registro.RowCount - 1
-                            Filtro += dgv_Registro.Rows(X).Cells("CD_MATERIAL").Value & ","
-                        Next X
-
-                        Filtro = Mid(Filtro, 1, Len(Filtro) - 1)
-                        Filtro += "))"
+                        ' The search's own filter, with its exclusion list turned into an
+                        ' inclusion, counted in the searched view.
+                        Filtro = Replace(Filtro, "(CD_MATERIAL NOT IN(", "(CD_MATERIAL IN(")
 
                         frm_Principal.st_Status.Text = "Aguarde... Verificando Itens Duplicados."
                         Application.DoEvents()
 
-                        ' Matching rows in the order's table mean the searched item was hidden as
-                        ' a duplicate, not that it was missing.
+                        ' Matching rows mean the searched item was hidden as a duplicate, not
+                        ' that it was missing.
                         If Busca_Count(Ds_Tabela_Pesquisa, Filtro) > 0 Then
                             MsgBox("PRODUTO PESQUISADO JÁ INFORMADO NO LANÇAMENTO ATUAL", vbExclamation + vbOKOnly, My.Application.Info.Title)
                         Else
@@ -1232,7 +1218,7 @@ Public Class frm_PesqServicos_Gravar_Itens
             End If
 
             If Pr_Maximo_Desconto > 0 Then
-                If Pr_Desconto > Pr_Maximo_Desconto Then
+                If CDbl(Pr_Desconto) > CDbl(Pr_Maximo_Desconto) Then
                     MsgBox("O Percentual de Desconto Informado não Autorizado para a Forma de Pagamento Atual." & vbNewLine & "Percentual Máximo de Desconto Configurado: " & Pr_Maximo_Desconto, vbExclamation + vbOKOnly, My.Application.Info.Title)
 
                     ' frm_Chamou tells the authorisation window who opened it. The outcome is read
