@@ -267,6 +267,7 @@ Public Class frm_Pesq_Rel_Financeiro_Fluxo_Caixa
 
             '--> Pesquisa novamente
             Call Pesquisar()
+            frm_Principal.st_Status.Text = "Pronto."
 
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
@@ -290,6 +291,7 @@ Public Class frm_Pesq_Rel_Financeiro_Fluxo_Caixa
 
             '--> Pesquisa novamente
             Call Pesquisar()
+            frm_Principal.st_Status.Text = "Pronto."
 
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
