@@ -287,7 +287,7 @@ Public Class frm_Plano_Contas
             frm_Principal.st_Status.Text = "Aguarde... Validando Campos Obrigatórios."
             Application.DoEvents()
             If IsNumeric(txt_Codigo.Text) = False Then
-                txt_Codigo.Text = Busca_MaxItem("CD_CONTA", "TBL_CONTABIL_PLANO_CONTAS", "")
+                txt_Codigo.Text = Busca_MaxItem("CD_CONTA", "TBL_CONTABIL_PLANO_CONTAS", "(CD_EMPRESA  = " & Codigo_Empresa & ")")
             End If
             If Trim(txt_Descricao.Text) = "" Then
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_Descricao, "Nome da Conta é Obrigatório.", ErrorIconAlignment.MiddleLeft)
