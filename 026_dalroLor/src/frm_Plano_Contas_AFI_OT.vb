@@ -398,7 +398,7 @@ Public Class frm_Plano_Contas_AFI_OT
                     ' For an existing record, the pair may only belong to this same CD_ID. Another
                     ' ID means a different row already holds the pair.
                     CodigoConta = Busca_Campo_Tabela(MethodBase.GetCurrentMethod.Name, Me.Name, "CD_ID", "TBL_PLANO_CONTAS_AFI_OT", "CD_EMPRESA = " & txt_Empresa.Text & " AND CD_CONTA_CONTABIL = " & txt_Conta_Contabil.Text, "", "")
-                    If CodigoConta <> lbl_ID.Text Then
+                    If IsNumeric(CodigoConta) = True AndAlso CodigoConta <> lbl_ID.Text Then
                         MsgBox("Já existe Conta cadastrada para a Empresa " & txt_Empresa.Text & " !", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                         Exit Sub
                     End If
