@@ -320,7 +320,7 @@ Public Class frm_Plano_Contas_Configuracao
 
                 'Deleta Registro Selecionado
                 Call Deleta_Dados("TBL_CONTABIL_PLANO_CONTAS_CONFIGURACAO",
-                                  "(CD_EMPRESA = " & lbl_Cod.Text & ")")
+                                  "(CD_ID = " & lbl_Cod.Text & ")")
             Else
 
                 If MsgBox("Cancelar Cadastro?", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2,
@@ -496,8 +496,12 @@ Public Class frm_Plano_Contas_Configuracao
                 If .State = 1 Then .Close()
 
                 'Abre Configuração
-                Dim Ds_Sql As String = "SELECT * FROM DBO.SEL_CONTABIL_PLANO_CONTAS_CONFIGURACAO " &
-                                        "WHERE (CD_EMPRESA = " & Codigo_Empresa & ")"
+                Dim Ds_Sql As String = "SELECT * FROM DBO.SEL_CONTABIL_PLANO_CONTAS_CONFIGURACAO "
+                If Codigo_Pesquisado > 0 Then
+                    Ds_Sql &= "WHERE (CD_ID = " & Codigo_Pesquisado & ")"
+                Else
+                    Ds_Sql &= "WHERE (CD_EMPRESA = " & Codigo_Empresa & ")"
+                End If
                 ' The view is opened updatable, so a later Gravar edits this row in place instead
                 ' of adding one. This holds whenever lbl_Cod is numeric.
                 .Open(Ds_Sql, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
@@ -505,6 +509,13 @@ Public Class frm_Plano_Contas_Configuracao
                 ' do not trigger a second reload of the same record.
                 Codigo_Pesquisado = 0
                 Ds_Sql = String.Empty
+
+                If .EOF Then
+                    .Close()
+                    Call Controla_Botoes(1)
+                    frm_Principal.st_Status.Text = "Pronto."
+                    Exit Sub
+                End If
 
                 If IsNumeric(.Fields("CD_ID").Value) Then lbl_Cod.Text = .Fields("CD_ID").Value
                 If IsNumeric(.Fields("CD_EMPRESA").Value) Then txt_Empresa.Text = .Fields("CD_EMPRESA").Value
