@@ -335,7 +335,7 @@ Public Class frm_Plano_Contas_Gerencial
 
             ' Gives the record a code before validation when the box holds none.
             If IsNumeric(txt_Codigo.Text) = False Then
-                txt_Codigo.Text = Busca_MaxItem("CD_CONTA_GERENCIAL", "TBL_CONTABIL_PLANO_CONTAS_GERENCIAL", "")
+                txt_Codigo.Text = Busca_MaxItem("CD_CONTA_GERENCIAL", "TBL_CONTABIL_PLANO_CONTAS_GERENCIAL", "(CD_EMPRESA  = " & Codigo_Empresa & ")")
             End If
 
             If Trim(txt_Descricao.Text) = "" Then
@@ -1361,6 +1361,8 @@ Public Class frm_Plano_Contas_Gerencial
                         MsgBox("Não é Possível Selecionar Centro do Tipo Sintético!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                         lbl_Centro_Custo.Text = ""
                         txt_Centro_Custo.Text = ""
+                        Cmd.Close()
+                        Cmd = Nothing
                         Exit Sub
                     Else
                         lbl_Centro_Custo.Text = Cmd.Fields("DS_CENTRO_CUSTO").Value
