@@ -796,10 +796,10 @@ Public Class frm_PreVenda_Configuracoes
 
             End If
 
-            ' Comando 2 comes from Excluir. Closing here makes the next Gravar take the
-            ' closed-recordset path and insert a new row, instead of updating the row just
-            ' deleted.
-            If Comando = 2 Then
+            ' Comando 2 comes from Excluir and Comando 0 from the Novo key. Closing here makes
+            ' the next Gravar take the closed-recordset path and insert a new row, instead of
+            ' writing through the row loaded before.
+            If Comando = 0 Or Comando = 2 Then
 
                 'Fechando Tabela de Configurações
                 If TbConfiguracao_PreVenda.State = 1 Then
@@ -1473,7 +1473,7 @@ Public Class frm_PreVenda_Configuracoes
 
                     SQL = "SELECT DS_FILIAL " & _
                           "FROM DBO.TBL_EMPRESAS_FILIAIS " & _
-                          "WHERE CD_FILIAL = " & txt_Filial.Text & " AND CD_EMPRESA = " & Codigo_Empresa
+                          "WHERE CD_FILIAL = " & txt_Filial.Text & " AND CD_EMPRESA = " & IIf(IsNumeric(txt_Empresa.Text), txt_Empresa.Text, Codigo_Empresa)
                     Call Procedures.Abrir_RecordSet(MethodBase.GetCurrentMethod.Name, Me.Name, 0, TbFilial, SQL)
                     SQL = String.Empty
 
