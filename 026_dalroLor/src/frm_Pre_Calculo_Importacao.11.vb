@@ -328,9 +328,14 @@ Partial Public Class frm_Pre_Calculo_Importacao
                         ' DS_ENTIDADE fills both the order label and the supplier label, and
                         ' CD_ENTIDADE goes into txt_Fornecedor. The order therefore decides the
                         ' supplier.
-                        lbl_Ordem_Compra.Text = .Fields("DS_ENTIDADE").Value
-                        txt_Fornecedor.Text = .Fields("CD_ENTIDADE").Value
-                        lbl_Fornecedor.Text = .Fields("DS_ENTIDADE").Value
+                        Try
+                            lbl_Ordem_Compra.Text = .Fields("DS_ENTIDADE").Value
+                            txt_Fornecedor.Text = .Fields("CD_ENTIDADE").Value
+                            lbl_Fornecedor.Text = .Fields("DS_ENTIDADE").Value
+                        Catch
+                            .Close()
+                            Throw
+                        End Try
 
                         ' On a match this passes an empty message, whereas the failure paths pass
                         ' error text.
@@ -342,8 +347,8 @@ Partial Public Class frm_Pre_Calculo_Importacao
                     .Close()
                 End With
 
-                ' The reference is released only after Close. An exception before this point
-                ' leaves the recordset to the catch path.
+                ' The reference is released only after Close. An exception while reading the
+                ' fields closes the recordset before reaching the catch path.
                 rs = Nothing
             Else
                 lbl_Ordem_Compra.Text = ""
