@@ -77,28 +77,18 @@ Partial Public Class frm_Pre_Calculo_Importacao
             ' directly.
             txt_VlDespesas_Alfandega.Text = CDbl(txt_VlAFRMM.Text) + CDbl(txt_VlComissao.Text) + CDbl(txt_VlArmazenagem.Text) + CDbl(txt_VlTHC.Text) + CDbl(txt_VlTaxa_Exped.Text) + CDbl(txt_VlTaxa_Siscomex.Text) + CDbl(txt_VlLiberacao.Text)
 
-            ' When the total is zero these guarded steps skip the assignment, so IPI, II, the ICMS
-            ' base and ICMS keep their earlier values instead of dropping to zero.
+            ' When the total is zero, IPI and II drop to zero, while the guarded ICMS base and ICMS
+            ' steps further below skip the assignment and keep their earlier values.
             If CDbl(txt_VlTotal.Text) > 0 Then
                 txt_VlIPI.Text = CDbl(txt_VlTotal.Text) * CDbl(txt_PrIPI.Text) / 100
+            Else
+                txt_VlIPI.Text = 0
             End If
 
             If CDbl(txt_VlTotal.Text) > 0 Then
                 txt_VlII.Text = CDbl(txt_VlTotal.Text) * CDbl(txt_PrII.Text) / 100
-            End If
-
-            If CDbl(txt_VlTotal.Text) > 0 Then
-                ' Gross-up so ICMS sits inside its own base: a sum of 1,000.00 at 18% gives 1,000
-                ' / 0.82 = 1,219.51, whose ICMS of 219.51 leaves exactly 1,000.00. VlPis and
-                ' VlCofins are read here before the step below recomputes them, so this base uses
-                ' whatever those fields held on entry, often the previous run's values. VlTotal
-                ' already includes the converted freight, and VlFrete_Nacional is added to this
-                ' sum a second time.
-                txt_VlBase_ICMS.Text = (CDbl(txt_VlTotal.Text) + CDbl(txt_VlFrete_Nacional.Text) + CDbl(txt_VlPis.Text) + CDbl(txt_VlCofins.Text) + CDbl(txt_VlIPI.Text) + CDbl(txt_VlII.Text) + CDbl(txt_VlDespesas_Alfandega.Text)) / (1 - (CDbl(txt_PrICMS.Text) / 100))
-            End If
-
-            If CDbl(txt_VlBase_ICMS.Text) > 0 Then
-                txt_VlICMS.Text = CDbl(txt_VlBase_ICMS.Text) * CDbl(txt_PrICMS.Text) / 100
+            Else
+                txt_VlII.Text = 0
             End If
 
             ' ICMS itself is left out; only the debit amount enters, and the transfer credit is
@@ -129,13 +119,25 @@ Partial Public Class frm_Pre_Calculo_Importacao
                 txt_VlCofins.Text = CDbl(txt_VlBase_Pis_Cofins.Text) * CDbl(txt_PrCofins.Text) / 100
             End If
 
-            If CDbl(txt_VlTotal_Sem_ICMS.Text) > 0 Then
-                ' Only a positive cost total is divided by the quantity; otherwise the previous
-                ' unit cost stays.
+            If CDbl(txt_VlTotal.Text) > 0 Then
+                ' Gross-up so ICMS sits inside its own base: a sum of 1,000.00 at 18% gives 1,000
+                ' / 0.82 = 1,219.51, whose ICMS of 219.51 leaves exactly 1,000.00. VlPis and
+                ' VlCofins are read here after the step above has recomputed them. VlTotal
+                ' already includes the converted freight.
+                txt_VlBase_ICMS.Text = (CDbl(txt_VlTotal.Text) + CDbl(txt_VlPis.Text) + CDbl(txt_VlCofins.Text) + CDbl(txt_VlIPI.Text) + CDbl(txt_VlII.Text) + CDbl(txt_VlDespesas_Alfandega.Text)) / (1 - (CDbl(txt_PrICMS.Text) / 100))
+            End If
+
+            If CDbl(txt_VlBase_ICMS.Text) > 0 Then
+                txt_VlICMS.Text = CDbl(txt_VlBase_ICMS.Text) * CDbl(txt_PrICMS.Text) / 100
+            End If
+
+            If CDbl(txt_VlTotal_Sem_ICMS.Text) > 0 AndAlso CDbl(txt_NrQuantidade.Text) <> 0 Then
+                ' Only a positive cost total with a nonzero quantity is divided by the quantity;
+                ' otherwise the previous unit cost stays.
                 txt_VlCusto_Unitario.Text = CDbl(txt_VlTotal_Sem_ICMS.Text) / CDbl(txt_NrQuantidade.Text)
             End If
 
-            If CDbl(txt_VlCusto_Unitario.Text) > 0 Then
+            If CDbl(txt_VlCusto_Unitario.Text) > 0 AndAlso CDbl(txt_VlCotacao.Text) <> 0 Then
                 txt_VlCusto_Unitario_Moeda.Text = CDbl(txt_VlCusto_Unitario.Text) / CDbl(txt_VlCotacao.Text)
             End If
 
