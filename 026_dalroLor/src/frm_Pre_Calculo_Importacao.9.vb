@@ -455,9 +455,8 @@ Partial Public Class frm_Pre_Calculo_Importacao
 
             ' The text is converted to a number for this comparison using the current culture, so
             ' "0" or "0,00" becomes 1 and a zero rate never remains. Blank or non-numeric text
-            ' makes the conversion throw, which ends in Trata_Erros without running
-            ' Formata_Campos.
-            If txt_VlCotacao.Text = 0 Then txt_VlCotacao.Text = 1
+            ' also becomes 1 before Formata_Campos runs.
+            If Not IsNumeric(txt_VlCotacao.Text) OrElse CDbl(txt_VlCotacao.Text) = 0 Then txt_VlCotacao.Text = 1
             Call Formata_Campos()
 
         Catch ex As System.Exception
