@@ -125,6 +125,10 @@ Partial Public Class frm_Pre_Venda
                             End If
                         End If
                     End If
+                    If .State = 1 Then
+                        .Close()
+                    End If
+                    RS = Nothing
                 End With
 
                 SQL2 = ""
