@@ -302,7 +302,7 @@ Partial Public Class frm_Pre_Venda
 
 			If IsNumeric(lbl_Cod.Text) Then
 				' DefaultButton2 makes No the default, so pressing Enter does not delete.
-				If MsgBox("Confirma Exclusão do Lançamento da Pré-Venda : " & lbl_Cod.Text & "?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = MsgBoxResult.No Then Exit Sub
+				If MsgBox("Confirma Exclusão do Lançamento da Pré-Venda : " & lbl_Cod.Text & "?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = MsgBoxResult.No Then frm_Principal.st_Status.Text = "Pronto." : Exit Sub
 
 				Call Loading_Inicia(False)
 
@@ -312,7 +312,7 @@ Partial Public Class frm_Pre_Venda
 			Else
 				' For an unsaved record nothing is deleted; the prompt only confirms discarding
 				' the entry.
-				If MsgBox("Cancelar Cadastro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = MsgBoxResult.No Then Exit Sub
+				If MsgBox("Cancelar Cadastro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = MsgBoxResult.No Then frm_Principal.st_Status.Text = "Pronto." : Exit Sub
 			End If
 
             Novo(2)
