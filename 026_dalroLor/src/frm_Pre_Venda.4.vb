@@ -138,6 +138,9 @@ Partial Public Class frm_Pre_Venda
                             Cd_Almoxarifado = .Fields("CD_ALMOXARIFADO").Value
                         End If
                         Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Vendedor, "", ErrorIconAlignment.MiddleLeft)
+                    Else
+                        lbl_Vendedor.Text = ""
+                        Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Vendedor, "Vendedor Não Encontrado ou Sem Acesso à Filial.", ErrorIconAlignment.MiddleLeft)
                     End If
                     .Close()
                 End With
@@ -271,6 +274,7 @@ Partial Public Class frm_Pre_Venda
     End Sub
 
     Private Sub Copiar_Registro()
+        Dim Tb_Itens As ADODB.Recordset = Nothing
         Try
             If Not IsNumeric(lbl_Cod.Text) Then
                 MsgBox("Nenhum Registro Carregado.", MsgBoxStyle.Critical, My.Application.Info.Title)
@@ -320,7 +324,7 @@ Partial Public Class frm_Pre_Venda
                 .Execute(Sql)
                 Codigo_Pesquisado = Busca_Identity("TBL_PDV_PRE_VENDA")
                 'Copia os Itens
-                Dim Tb_Itens As New ADODB.Recordset
+                Tb_Itens = New ADODB.Recordset
                 With Tb_Itens
                     .ActiveConnection = CnBanco
                     .CursorLocation = CursorLocationEnum.adUseClient
@@ -381,6 +385,7 @@ Partial Public Class frm_Pre_Venda
             Localizar()
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
+            Fechar_Recordset(Tb_Itens)
             Try
                 Transacao_Cancelar(Me)
             Catch
