@@ -57,6 +57,7 @@ Partial Public Class frm_Pre_Venda
 #Region " Procedimentos "
 
     Private Sub Get_Verifica_Percentual_Desconto_FrPagto(Optional X_Verifica_Valor As Boolean = False)
+        Dim rsVlMaxDesconto As New ADODB.Recordset
         Try
             ' The code is concatenated straight into the SQL below, so non-numeric text must stop
             ' here. An empty field also ends the check silently.
@@ -68,7 +69,6 @@ Partial Public Class frm_Pre_Venda
             ' DoEvents lets the status text paint before the query blocks the UI thread.
             System.Windows.Forms.Application.DoEvents()
 
-            Dim rsVlMaxDesconto As New ADODB.Recordset
             Dim X_Consulta As String = ""
 
             With rsVlMaxDesconto
@@ -122,6 +122,7 @@ Partial Public Class frm_Pre_Venda
             End With
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
+            Fechar_Recordset(rsVlMaxDesconto)
             Trata_Erros(ex.Message & vbNewLine & _
                         "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
@@ -422,6 +423,7 @@ Partial Public Class frm_Pre_Venda
             If Busca_Count("TBL_CONFIGURACOES_PDV_PRE_VENDA", "CD_EMPRESA = " & Codigo_Empresa & " AND CD_FILIAL = " & Codigo_Filial) <= 0 Then
                 MsgBox("Configuração de Pré Venda não Configurado para a Filial Atual!" & vbNewLine & "Verifique as Configurações [Menu / Faturamento / Pré Venda / Configurações].", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                 MyBase.Dispose()
+                Exit Sub
             End If
             Carrega_Configuracoes_Usuario()
             Select Case frm_Nome
