@@ -79,11 +79,13 @@ Partial Public Class frm_Pre_Venda
     Private Sub btn_Cliente_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Cliente.Click
         Try
             frm_Nome = Me.Name
+            Dim X_Lbl_Anterior As String = lbl_Cliente.Text
             Centra_Pesquisa(frm_PesqEntidades, "frm_Clientes", False, False)
+            Dim X_Escolheu As Boolean = (lbl_Cliente.Text <> X_Lbl_Anterior)
             If IsNumeric(txt_Cliente.Text) Then
                 Get_Dados_Padrao_Cliente()
+                If X_Escolheu Then lbl_Cliente.Text = lbl_Cliente.Text & Get_Limite_Credito_Extenso(txt_Cliente.Text)
             End If
-            lbl_Cliente.Text = lbl_Cliente.Text & Get_Limite_Credito_Extenso(txt_Cliente.Text)
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
