@@ -187,6 +187,7 @@ Partial Public Class frm_Pre_Venda
                             End If
                         End If
                     End If
+                    .Close()
                 End With
 
                 TbSubGrupo = New ADODB.Recordset
@@ -224,6 +225,7 @@ Partial Public Class frm_Pre_Venda
                             End If
                         End If
                     End If
+                    .Close()
                 End With
 
                 TbGrupoEmpresa = New ADODB.Recordset
@@ -259,6 +261,7 @@ Partial Public Class frm_Pre_Venda
                             End If
                         End If
                     End If
+                    .Close()
                 End With
 
                 TbEmpresaFilial = New ADODB.Recordset
@@ -294,6 +297,7 @@ Partial Public Class frm_Pre_Venda
                             End If
                         End If
                     End If
+                    .Close()
                 End With
             End If
 
