@@ -226,8 +226,8 @@ Partial Public Class frm_Pre_Venda_Itens
     ''' example, unit 10, quantity 3 and 5% give a discount of 10 * 3 * 0.05 = 1.5.
     ''' </summary>
     Private Sub Get_Tabela_Preco()
+        Dim X_Recordset As ADODB.Recordset = Nothing
         Try
-            Dim X_Recordset As ADODB.Recordset
             Dim Nm_Tabela As ADODB.Recordset
 
             Dim Cd_Tabela_Preco As Long
@@ -335,6 +335,7 @@ Partial Public Class frm_Pre_Venda_Itens
 
             st_Status.Text = "Pronto."
         Catch ex As Exception
+            Fechar_Recordset(X_Recordset)
             Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " + MethodBase.GetCurrentMethod.Name(), Me.Name, Nothing)
         End Try
     End Sub
