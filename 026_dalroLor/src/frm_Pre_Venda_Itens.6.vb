@@ -28,12 +28,12 @@ Partial Public Class frm_Pre_Venda_Itens
     End Sub
 
     Private Sub Carrega_Configuracoes_Usuario()
+        Dim Conf_Usuario As New ADODB.Recordset
         Try
             frm_Principal.st_Status.Text = "Aguarde... Carregando Configurações do Usuário."
             ' DoEvents lets the status text repaint before the blocking query. It also lets other
             ' queued events run during this call.
             System.Windows.Forms.Application.DoEvents()
-            Dim Conf_Usuario As New ADODB.Recordset
             Dim sSql As String
             With Conf_Usuario
                 .ActiveConnection = CnBanco
@@ -51,6 +51,7 @@ Partial Public Class frm_Pre_Venda_Itens
                 .Close()
             End With
         Catch ex As Exception
+            Fechar_Recordset(Conf_Usuario)
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -100,6 +101,7 @@ Partial Public Class frm_Pre_Venda_Itens
     End Sub
 
     Private Sub Get_Verifica_Percentual_Desconto_FrPagto(Optional ByVal X_Verifica_Valor As Boolean = False, Optional ByVal X_Verifica_Percentual As Boolean = False)
+        Dim Desconto_FrPagto As New ADODB.Recordset
         Try
             ' The payment method code is put straight into the SQL. Only numeric text reaches the
             ' query, and otherwise the whole check is skipped and the status text is left as it
@@ -107,7 +109,6 @@ Partial Public Class frm_Pre_Venda_Itens
             If IsNumeric(frm_Pre_Venda.txt_FrPagto.Text) Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Desconto Forma de Pagamento."
                 System.Windows.Forms.Application.DoEvents()
-                Dim Desconto_FrPagto As New ADODB.Recordset
                 Dim sSql As String = ""
                 With Desconto_FrPagto
                     .ActiveConnection = CnBanco
@@ -201,6 +202,7 @@ Partial Public Class frm_Pre_Venda_Itens
                 frm_Principal.st_Status.Text = "Pronto."
             End If
         Catch ex As Exception
+            Fechar_Recordset(Desconto_FrPagto)
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -301,6 +303,9 @@ Partial Public Class frm_Pre_Venda_Itens
                         Call Get_Verifica_Percentual_Desconto_FrPagto(False, True)
                     End If
                 End If
+            Else
+                Me.txt_PrDesconto.Text = 0
+                Call Formata_Campos()
             End If
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
