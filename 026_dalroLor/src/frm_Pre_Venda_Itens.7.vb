@@ -177,10 +177,11 @@ Partial Public Class frm_Pre_Venda_Itens
     End Function
 
     Private Sub txtLote_Validating(sender As Object, e As CancelEventArgs) Handles txtLote.Validating
-        Dim codigoMaterial As Integer = Integer.Parse(txt_Produto.Text)
+        Dim codigoMaterial As Integer
         ' An empty lot field is checked as lot 0.
         Dim codigoLote As Integer = Integer.Parse(If(String.IsNullOrEmpty(txtLote.Text), 0, txtLote.Text))
-        Dim codigoCompra As Integer = Integer.Parse(ed_Pedido.Text)
+        Dim codigoCompra As Integer
+        If Not Integer.TryParse(txt_Produto.Text, codigoMaterial) OrElse Not Integer.TryParse(ed_Pedido.Text, codigoCompra) Then Exit Sub
         Dim mensagemErro As String = String.Empty
         If Not _loteServico.VerificarLote(codigoCompra, codigoMaterial, codigoLote, mensagemErro, Nothing, False) Then
             Provider_Erro(frm_Principal.ErrorProvider, txtLote, mensagemErro, ErrorIconAlignment.MiddleLeft)
