@@ -156,6 +156,8 @@ Partial Public Class frm_Pre_Venda_Simplificado
 
     Private Sub Get_Tabela_Preco()
 
+        Dim TbEntidade As New ADODB.Recordset
+
         Try
 
             '->Verifica se o produto foi informado
@@ -167,7 +169,6 @@ Partial Public Class frm_Pre_Venda_Simplificado
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela de Preço do Cliente."
             Application.DoEvents()
 
-            Dim TbEntidade As New ADODB.Recordset
             Dim vComando As String
 
             With TbEntidade
@@ -210,7 +211,7 @@ Partial Public Class frm_Pre_Venda_Simplificado
 
                         vComando = "SELECT CD_MOEDA, VL_UNITARIO, VL_MINIMO, PR_COMISSAO, PR_DESCONTO FROM DBO.SEL_TABELA_PRECOS_ITENS WHERE " & _
                                    "CD_TABELA_PRECO = " & vCD_TABELA_PRECO & " AND " & _
-                                   "CD_MATERIAL = " & txt_Produto.Text & " AND (CD_FORMA_PAGAMENTO = " & txt_FrPagto.Text & " OR CD_CARTEIRA = " & txt_Carteira.Text & ")"
+                                   "CD_MATERIAL = " & txt_Produto.Text & " AND (CD_FORMA_PAGAMENTO = " & Codigo_Material(txt_FrPagto.Text) & " OR CD_CARTEIRA = " & Codigo_Material(txt_Carteira.Text) & ")"
 
                         Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, 0, TbEntidade, vComando)
 
@@ -278,6 +279,8 @@ Partial Public Class frm_Pre_Venda_Simplificado
             frm_Principal.st_Status.Text = "Pronto."
 
         Catch Ex As System.Exception
+
+            Fechar_Recordset(TbEntidade)
 
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
 
