@@ -9,9 +9,8 @@ Partial Public Class frm_Pre_Venda_Simplificado
 
         ' The field is skipped while it still holds Variaveis.txt_DescCampo.
         If txt_VlDesconto_Item.Text = Variaveis.txt_DescCampo Then Exit Sub
-        ' Without a numeric payment method, no limit can be looked up, so even the cap against the
-        ' total is skipped.
-        If IsNumeric(txt_FrPagto.Text) = False Then Exit Sub
+        ' Without a numeric payment method, no limit can be looked up, but the cap against the
+        ' total still applies.
 
         Formata_Campos()
 
@@ -48,7 +47,7 @@ Partial Public Class frm_Pre_Venda_Simplificado
         Application.DoEvents()
 
         Dim X_Valor As String = ""
-        X_Valor = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name,
+        If IsNumeric(txt_FrPagto.Text) Then X_Valor = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name,
                                      "VL_MAXIMO_DESCONTO",
                                      "TBL_FINANCEIRO_FORMAS_PAGAMENTO",
                                      "CD_FORMA_PAGAMENTO = " & txt_FrPagto.Text, "", "")
@@ -87,7 +86,7 @@ Partial Public Class frm_Pre_Venda_Simplificado
 
         ' The percentage is derived from the accepted value. Example: discount 15 on total 200
         ' gives 7.5.
-        txt_PrDesconto_Item.Text = (txt_VlDesconto_Item.Text / ed_VlTotal.Text * 100)
+        If CDbl(ed_VlTotal.Text) <> 0 Then txt_PrDesconto_Item.Text = (txt_VlDesconto_Item.Text / ed_VlTotal.Text * 100) Else txt_PrDesconto_Item.Text = 0
         Formata_Campos()
 
         ' The percentage check is skipped after an approval, so the supervisor is asked only once
