@@ -9,6 +9,8 @@ Imports Mivorio.Empresarial
 Partial Public Class frm_Pre_Venda_Simplificado
     Inherits System.Windows.Forms.Form
 
+    Private _quantidadeCalculadaPeso As String = Nothing
+
 #Region "Calculo do Produto"
 
 #End Region
@@ -19,8 +21,10 @@ Partial Public Class frm_Pre_Venda_Simplificado
         Try
             If (e.KeyCode = Keys.Enter) Then
                 Formata_Campos()
-                If CDbl(Nr_Indice_Calculo_Peso_Produto) > 0 Then
+                If CDbl(Nr_Indice_Calculo_Peso_Produto) > 0 AndAlso txt_NrQuantidade.Text <> _quantidadeCalculadaPeso Then
                     txt_NrQuantidade.Text = CDbl(txt_NrQuantidade.Text) * CDbl(Nr_Indice_Calculo_Peso_Produto)
+                    Formata_Campos()
+                    _quantidadeCalculadaPeso = txt_NrQuantidade.Text
                 End If
                 If CDbl(txt_PrDesconto_Item.Text) > 0 Then
                     If CDbl(ed_VlTotal.Text) > 0 Then
@@ -235,6 +239,7 @@ Partial Public Class frm_Pre_Venda_Simplificado
                             Exit Sub
                         Else
                             Nr_Indice_Calculo_Peso_Produto = CDbl(Rst_Pesq.Fields("NR_INDICE_CALCULO_QUANTIDADE_PESO").Value)
+                            _quantidadeCalculadaPeso = Nothing
                             If Rst_Pesq.Fields("X_LEMBRETE_VENDA_OBS").Value = True Then
                                 If Not IsDBNull(Rst_Pesq.Fields("DS_OBS").Value) Then
                                     MsgBox(Rst_Pesq.Fields("DS_OBS").Value, MsgBoxStyle.Information, My.Application.Info.Title)
@@ -319,6 +324,8 @@ Partial Public Class frm_Pre_Venda_Simplificado
             End If
         Catch ex As System.Exception
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+        Finally
+            Fechar_Recordset(Rst_Pesq)
         End Try
     End Sub
 
