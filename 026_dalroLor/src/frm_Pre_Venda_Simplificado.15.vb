@@ -17,12 +17,14 @@ Partial Public Class frm_Pre_Venda_Simplificado
     ''' </summary>
     Private Sub Busca_Natureza(ByVal Cod_Produto As String)
 
+        Dim TbTributacao As ADODB.Recordset = Nothing
+        Dim TbProdutoSubgrupo As ADODB.Recordset = Nothing
+        Dim TbProduto As ADODB.Recordset = Nothing
+        Dim TbFilial As ADODB.Recordset = Nothing
+        Dim X_Falhou As Boolean = False
+
         Try
             Dim wUf_Principal As String = frm_Principal.st_UF.Text
-            Dim TbTributacao As ADODB.Recordset
-            Dim TbProdutoSubgrupo As ADODB.Recordset
-            Dim TbProduto As ADODB.Recordset
-            Dim TbFilial As ADODB.Recordset
             ' The subgroup lookup needs a value even when no product row is found, so this starts
             ' at "0".
             Dim wCd_Subgrupo As String = 0
@@ -199,9 +201,16 @@ Partial Public Class frm_Pre_Venda_Simplificado
 
             frm_Principal.st_Status.Text = "Pronto."
         Catch Ex As Exception
+            X_Falhou = True
             Call Trata_Erros(Ex.Message & Chr(13) & Chr(10) & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name,
                              Me.Name,
                              Nothing)
+        Finally
+            Fechar_Recordset(TbTributacao)
+            Fechar_Recordset(TbProduto)
+            Fechar_Recordset(TbProdutoSubgrupo)
+            Fechar_Recordset(TbFilial)
+            If Not X_Falhou Then frm_Principal.st_Status.Text = "Pronto."
         End Try
 
     End Sub
