@@ -157,7 +157,7 @@ Partial Public Class frm_Pre_Venda_Simplificado
                     Do While Not .EOF
                         If IsNumeric(.Fields("NR_DOCUMENTO").Value) And String.IsNullOrEmpty(st_Nota_Fatura) Then
                             st_Nota_Fatura = "Nota Fiscal de Venda Nr.: " & .Fields("NR_DOCUMENTO").Value & vbTab ' Nota Emitida ou não Autorizada
-                        Else
+                        ElseIf IsNumeric(.Fields("NR_DOCUMENTO").Value) Then
                             st_Nota_Fatura &= "Nota Fiscal de Venda Nr.: " & .Fields("NR_DOCUMENTO").Value & vbTab ' Nota Emitida ou não Autorizada
                         End If
                         If Trim(st_Nota_Fatura) <> "" Then
@@ -188,7 +188,9 @@ Partial Public Class frm_Pre_Venda_Simplificado
                         End If
                     End If
                 End If
+                Fechar_Recordset(rec)
             End With
+            rec = Nothing
             Dim Mensagem As String = ""
             If Trim(st_Nota_Fatura) <> "" Or Trim(st_CupomFiscal) <> "" Then
                 Mensagem = "Detalhes do Rastreamento." & vbNewLine & vbNewLine
