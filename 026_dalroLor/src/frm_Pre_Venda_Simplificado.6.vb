@@ -245,7 +245,7 @@ Partial Public Class frm_Pre_Venda_Simplificado
 
     Private Function Verifica_Itens() As Boolean
         Try
-            If ed_VlTotalNF.Text <= 0 Then Return True
+            If Not IsNumeric(ed_VlTotalNF.Text) OrElse ed_VlTotalNF.Text <= 0 Then Return True
 
             Return False
         Catch Erro As Exception
