@@ -315,7 +315,7 @@ Partial Public Class frm_Pre_Venda_Simplificado
             ' The lot field is editable only when the company manages lots.
             txtLote.Enabled = ObterConfiguracaoGerenciamentoLotesEmpresa()
 
-            validarEstoqueOutrasPreVenda = retornarValorConsulta(Of Boolean)($"SELECT X_VALIDA_ESTOQUE_OUTRAS_PREVENDA FROM TBL_CONFIGURACOES_PDV_PRE_VENDA WHERE CD_FILIAL = {Codigo_Filial}", False, False)
+            validarEstoqueOutrasPreVenda = retornarValorConsulta(Of Boolean)($"SELECT X_VALIDA_ESTOQUE_OUTRAS_PREVENDA FROM TBL_CONFIGURACOES_PDV_PRE_VENDA WHERE CD_EMPRESA = {Codigo_Empresa} AND CD_FILIAL = {Codigo_Filial}", False, False)
 
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
