@@ -361,7 +361,9 @@ Partial Public Class frm_Pre_Venda_Simplificado
                 Sql = String.Empty
 
                 If TbStatus.RecordCount = 0 Then
+                    lbl_Status.Text = ""
                     Provider_Erro(frm_Principal.ErrorProvider, ed_Status, "Nenhum Status com este Código", ErrorIconAlignment.MiddleLeft)
+                    e.Cancel = True
                 Else
                     lbl_Status.Text = TbStatus.Fields("DS_STATUS").Value
                     Provider_Erro(frm_Principal.ErrorProvider, ed_Status, "", ErrorIconAlignment.MiddleLeft)
