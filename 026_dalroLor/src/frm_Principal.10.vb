@@ -310,7 +310,7 @@ Partial Class frm_Principal
 
             Dim dsImpostos As New DataSet
             dsImpostos = Get_Configuracoes_Impostos()
-            If dsImpostos.Tables.Count > 0 And dsImpostos.Tables(0).Rows.Count > 0 Then
+            If dsImpostos.Tables.Count > 0 AndAlso dsImpostos.Tables(0).Rows.Count > 0 Then
                 X_Regra_Pis_Cofins_CSLL = CBool(dsImpostos.Tables(0).Rows(0)("X_REGRA_PIS_COFINS_CSLL_CUMULATIVA").ToString())
             End If
 
@@ -342,15 +342,16 @@ Partial Class frm_Principal
                     End If
                 End If
 
-                ' The update scripts menu and its separator stay visible only for administrators
-                ' and the master user.
-                If Not X_Usuario_Administrador AndAlso DescricaoLoginConectar <> Ds_Usuario_Master Then
-                    mnu_Administracao_ScriptsAtualizacao.Visible = False
-                    mnu_Administracao_SeparadorScriptsAtualizacao.Visible = False
-                End If
             Catch ex As Exception
 
             End Try
+
+            ' The update scripts menu and its separator stay visible only for administrators
+            ' and the master user.
+            If Not X_Usuario_Administrador AndAlso DescricaoLoginConectar <> Ds_Usuario_Master Then
+                mnu_Administracao_ScriptsAtualizacao.Visible = False
+                mnu_Administracao_SeparadorScriptsAtualizacao.Visible = False
+            End If
 
             mnu_Contabilidade_Relatorios_Contabeis_Custos_ContaGerencial_MOD3.Visible = X_Custos_Parcelas
             ' The MOD3 item is removed from its parent menu, not just hidden, when costs are not
