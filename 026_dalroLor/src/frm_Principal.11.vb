@@ -442,7 +442,7 @@ Partial Public Class frm_Principal
     Private Sub btnEmpresas_Click(sender As Object, e As EventArgs) Handles btnEmpresas.Click
         Try
             If MsgBox("Confirma Realizar Troca de Empresa/Filial?" & vbNewLine &
-                      "TODAS AS JANELAS SERÃO FECHADAS, OS DADOS NÃO SALVOS SERÃO PERDIDOS!", vbYesNo + vbCritical + vbQuestion, My.Application.Info.Title) = vbNo Then
+                      "TODAS AS JANELAS SERÃO FECHADAS, OS DADOS NÃO SALVOS SERÃO PERDIDOS!", vbYesNo + vbCritical, My.Application.Info.Title) = vbNo Then
                 Exit Sub
             End If
 
