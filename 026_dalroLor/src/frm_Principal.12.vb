@@ -317,7 +317,7 @@ Partial Public Class frm_Principal
                 'Quando na pasta de execução do sistema houver um arquivo "urldirect.txt", ele contém a url de acesso ao direct.
                 If System.IO.File.Exists(My.Application.Info.DirectoryPath + "\urldirect.txt") Then
                     Dim objReader As New System.IO.StreamReader(My.Application.Info.DirectoryPath + "\urldirect.txt")
-                    url = objReader.ReadToEnd()
+                    url = objReader.ReadToEnd().Trim()
                     objReader.Close()
                 End If
 
@@ -334,8 +334,8 @@ Partial Public Class frm_Principal
                 buscaSql = String.Empty
 
                 If buscaUsuario.RecordCount > 0 Then
-                    strNomeUsuario = buscaUsuario.Fields("DS_USUARIO").Value
-                    strEmail = buscaUsuario.Fields("DS_EMAIL").Value
+                    strNomeUsuario = Convert.ToString(buscaUsuario.Fields("DS_USUARIO").Value)
+                    strEmail = Convert.ToString(buscaUsuario.Fields("DS_EMAIL").Value)
                 End If
 
                 If buscaUsuario.State = ADODB.ObjectStateEnum.adStateOpen Then
@@ -356,7 +356,7 @@ Partial Public Class frm_Principal
                              strNomeUsuario & "|10"
 
                 token = System.Text.Encoding.UTF8.GetBytes(token)
-                url = url & "/api/atendimentocliente?token=" & System.Convert.ToBase64String(token)
+                url = url & "/api/atendimentocliente?token=" & Uri.EscapeDataString(System.Convert.ToBase64String(token))
                 Process.Start(url)
 
             Else
