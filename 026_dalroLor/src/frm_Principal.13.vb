@@ -157,7 +157,7 @@ Partial Public Class frm_Principal
 
                         Loop
                     Else
-                        Sq_Ds_Todos_Departamentos_Usuario = Sq_Ds_Todos_Departamentos_Usuario & " AND (CD_DEPARTAMENTO = " & .Fields("CD_DEPARTAMENTO").Value & ")"
+                        Sq_Ds_Todos_Departamentos_Usuario = Sq_Ds_Todos_Departamentos_Usuario & " OR CD_DEPARTAMENTO = " & .Fields("CD_DEPARTAMENTO").Value
                         .MoveNext()
 
                         Do Until .EOF
@@ -282,7 +282,7 @@ Partial Public Class frm_Principal
             'Versão Express
             If dadosTamanhoBanco.Versao.IndexOf("Express") >= 0 Then
                 'O banco de dados SQL Server da versão Express pode ter no máximo 10GB de tamanho, logo, notificamos que chegou a 9GB.
-                If tamanhoBanco = 9 Then
+                If tamanhoBanco >= 9 And tamanhoBanco < 9.5 Then
                     mensagemNotificacao =
                     String.Format("Atenção!{0}O Banco de Dados SQL Server atingiu o tamanho de {1} de um tamanho máximo de 10 GB de sua versão do SQL Server.{0}Por gentileza, entre em contato com o suporte para avaliação de sua versão do SQL Server.",
                                   vbNewLine,
