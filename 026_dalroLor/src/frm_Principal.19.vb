@@ -471,7 +471,7 @@ Partial Public Class frm_Principal
 
     Private Sub mnu_Financeiro_Relatorios_FluxoDeCaixaPrevisto_Carteira_Modelo2_Click(sender As Object, e As EventArgs) Handles mnu_Financeiro_Relatorios_FluxoDeCaixaPrevisto_Carteira_Modelo2.Click
         frm_Rel_Financeiro_Fluxo_Caixa_Previsto_Carteira_Mod2 = New frm_Rel_Financeiro
-        Call CentraMDIFilho_Relatorio(Me, frm_Rel_Financeiro_Fluxo_Caixa_Previsto_Carteira_Mod2, "frm_Rel_Financeiro_Fluxo_Caixa_Previsto_Carteira_Mod2", "Relatório de Fluxo de Caixa Previsto por Carteira", "Fluxo de Caixa Previsto", "Carteira - Mod2", 3)
+        Call CentraMDIFilho_Relatorio(Me, frm_Rel_Financeiro_Fluxo_Caixa_Previsto_Carteira_Mod2, "frm_Rel_Financeiro_Fluxo_Caixa_Previsto_Carteira_Mod2", "Relatório de Fluxo de Caixa Previsto por Carteira", "Fluxo de Caixa Previsto", "Carteira - Mod2", 2)
     End Sub
 
 #End Region
