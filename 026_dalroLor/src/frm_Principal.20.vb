@@ -418,15 +418,15 @@ Partial Public Class frm_Principal
     End Sub
 
     Private Sub mnu_Faturamento_Relatorios_Cupom_Fiscal_Menor_Preco_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnu_Faturamento_Relatorios_Cupom_Fiscal_Menor_Preco.Click
-        frm_Rel_Faturamento_Cupom_Fiscal_Maior_Preco = New frm_Rel_Faturamento
-
-        CentraMDIFilho_Relatorio(Me, frm_Rel_Faturamento_Cupom_Fiscal_Maior_Preco, "frm_Rel_Faturamento_Cupom_Fiscal_Maior_Preco", "Relatório de Cupom Fiscal Maior Preço", "Cupom Fiscal", "Maior Preço", 1)
-    End Sub
-
-    Private Sub mnu_Faturamento_Relatorios_Cupom_Fiscal_Maior_Preco_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnu_Faturamento_Relatorios_Cupom_Fiscal_Maior_Preco.Click
         frm_Rel_Faturamento_Cupom_Fiscal_Menor_Preco = New frm_Rel_Faturamento
 
         CentraMDIFilho_Relatorio(Me, frm_Rel_Faturamento_Cupom_Fiscal_Menor_Preco, "frm_Rel_Faturamento_Cupom_Fiscal_Menor_Preco", "Relatório de Cupom Fiscal Menor Preço", "Cupom Fiscal", "Menor Preço", 1)
+    End Sub
+
+    Private Sub mnu_Faturamento_Relatorios_Cupom_Fiscal_Maior_Preco_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnu_Faturamento_Relatorios_Cupom_Fiscal_Maior_Preco.Click
+        frm_Rel_Faturamento_Cupom_Fiscal_Maior_Preco = New frm_Rel_Faturamento
+
+        CentraMDIFilho_Relatorio(Me, frm_Rel_Faturamento_Cupom_Fiscal_Maior_Preco, "frm_Rel_Faturamento_Cupom_Fiscal_Maior_Preco", "Relatório de Cupom Fiscal Maior Preço", "Cupom Fiscal", "Maior Preço", 1)
     End Sub
 
     Private Sub mnu_Faturamento_Relatorios_Cupom_Fiscal_Visitas_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnu_Faturamento_Relatorios_Cupom_Fiscal_Visitas.Click
