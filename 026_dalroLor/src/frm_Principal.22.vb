@@ -157,7 +157,7 @@ Partial Public Class frm_Principal
 
         frm_Rel_Faturamento_Pedidos_Tipo_Embalagem = New frm_Rel_Faturamento
 
-        Call CentraMDIFilho_Relatorio(Me, frm_Rel_Faturamento_Pedidos_Tipo_Embalagem, "frm_Rel_Faturamento_Pedidos_Tipo_Embalagem", "Relatório de Pedidos - Controle Parcial de Faturamento", "Pedidos", "Tipo de Embalagem", 1)
+        Call CentraMDIFilho_Relatorio(Me, frm_Rel_Faturamento_Pedidos_Tipo_Embalagem, "frm_Rel_Faturamento_Pedidos_Tipo_Embalagem", "Relatório de Pedidos - Tipo de Embalagem", "Pedidos", "Tipo de Embalagem", 1)
 
     End Sub
 
@@ -294,7 +294,7 @@ Partial Public Class frm_Principal
 
         frm_Rel_Faturamento_Ordem_de_Servico_Tipo_Atendimento = New frm_Rel_Faturamento
 
-        Call CentraMDIFilho_Relatorio(Me, frm_Rel_Faturamento_Ordem_de_Servico_Tipo_Atendimento, "frm_Rel_Faturamento_Ordem_de_Servico_Tipo_Atendimento", "Relatório de Ordem de Serviço por Status", "Ordem de Serviço", "Tipo Atend.", 1)
+        Call CentraMDIFilho_Relatorio(Me, frm_Rel_Faturamento_Ordem_de_Servico_Tipo_Atendimento, "frm_Rel_Faturamento_Ordem_de_Servico_Tipo_Atendimento", "Relatório de Ordem de Serviço por Tipo de Atendimento", "Ordem de Serviço", "Tipo Atend.", 1)
 
 
     End Sub
