@@ -21,14 +21,15 @@ Partial Public Class frm_Principal : Inherits System.Windows.Forms.Form
 
     ''' <summary>
     ''' The module code is read from TBL_FORMULARIOS_MODULOS for the row whose DS_MODULO is 'AJUDA',
-    ''' instead of being a fixed number as in the other handlers. CLng throws if the lookup returns
-    ''' text that is not numeric.
+    ''' instead of being a fixed number as in the other handlers. If the lookup returns a value that
+    ''' is empty or not numeric, module code 8 is used.
     ''' </summary>
     Private Sub mnu_Ajuda_Notas_Tecnicas_Click(sender As System.Object, e As System.EventArgs) Handles mnu_Ajuda_Notas_Tecnicas.Click
         'Código do Módulo
-        Dim Codigo_Modulo As Long = CLng(Funcoes.Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "CD_MODULO", "TBL_FORMULARIOS_MODULOS", "DS_MODULO = '" & "AJUDA" & "'", "", ""))
+        Dim Valor_Modulo As Object = Funcoes.Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "CD_MODULO", "TBL_FORMULARIOS_MODULOS", "DS_MODULO = '" & "AJUDA" & "'", "", "")
+        Dim Codigo_Modulo As Long = CLng(IIf(IsNumeric(Valor_Modulo), Valor_Modulo, 8))
         'Chamar Formulário
-        Procedures.CentraMDIFilho(Me, frm_Notas_Tecnicas, CLng(IIf(IsNumeric(Codigo_Modulo), Codigo_Modulo, 8)))
+        Procedures.CentraMDIFilho(Me, frm_Notas_Tecnicas, Codigo_Modulo)
     End Sub
     ''' <summary>
     ''' File import and export screens go through Get_Exportacao_Arquivos by form name string, not
