@@ -247,6 +247,7 @@ Partial Public Class frm_Principal
             .WindowState = FormWindowState.Maximized
         }
         cliente.ShowDialog()
+        cliente.Dispose()
     End Sub
 
     Private Sub ClienteDadosLgpdToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ClienteDadosLgpdToolStripMenuItem.Click
