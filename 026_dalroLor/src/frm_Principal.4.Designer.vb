@@ -29,14 +29,14 @@ Partial Class frm_Principal
         '
         Me.mnu_Faturamento_Relatorios_Cupom_Fiscal_Menor_Preco.Name = "mnu_Faturamento_Relatorios_Cupom_Fiscal_Menor_Preco"
         Me.mnu_Faturamento_Relatorios_Cupom_Fiscal_Menor_Preco.Size = New System.Drawing.Size(299, 26)
-        Me.mnu_Faturamento_Relatorios_Cupom_Fiscal_Menor_Preco.Tag = "frm_Rel_Faturamento_Cupom_Fiscal_Maior_Preco"
+        Me.mnu_Faturamento_Relatorios_Cupom_Fiscal_Menor_Preco.Tag = "frm_Rel_Faturamento_Cupom_Fiscal_Menor_Preco"
         Me.mnu_Faturamento_Relatorios_Cupom_Fiscal_Menor_Preco.Text = "Menor Preço"
         '
         'mnu_Faturamento_Relatorios_Cupom_Fiscal_Maior_Preco
         '
         Me.mnu_Faturamento_Relatorios_Cupom_Fiscal_Maior_Preco.Name = "mnu_Faturamento_Relatorios_Cupom_Fiscal_Maior_Preco"
         Me.mnu_Faturamento_Relatorios_Cupom_Fiscal_Maior_Preco.Size = New System.Drawing.Size(299, 26)
-        Me.mnu_Faturamento_Relatorios_Cupom_Fiscal_Maior_Preco.Tag = "frm_Rel_Faturamento_Cupom_Fiscal_Menor_Preco"
+        Me.mnu_Faturamento_Relatorios_Cupom_Fiscal_Maior_Preco.Tag = "frm_Rel_Faturamento_Cupom_Fiscal_Maior_Preco"
         Me.mnu_Faturamento_Relatorios_Cupom_Fiscal_Maior_Preco.Text = "Maior Preço"
         '
         'mnu_Faturamento_Relatorios_Cupom_Fiscal_Visitas
