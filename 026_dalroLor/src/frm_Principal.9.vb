@@ -45,11 +45,11 @@ Partial Public Class frm_Principal
     ''' </summary>
     Private Sub SetImageRevenda()
         Dim NomeProcedure As String = System.Reflection.MethodBase.GetCurrentMethod().Name
+        Dim rst_Revenda As New Recordset
         Try
             Me.st_Status.Text = "Aguarde... Buscando LogoMarca."
             ' Lets the status text repaint before the query blocks the UI thread.
             Application.DoEvents()
-            Dim rst_Revenda As New Recordset
             With rst_Revenda
                 .ActiveConnection = ConexaoBd.CnBanco
                 ' A client-side cursor makes RecordCount return the real row count, which the
@@ -143,6 +143,8 @@ Partial Public Class frm_Principal
             ' The error goes to Trata_Erros with the procedure name instead of being raised, so
             ' the caller carries on.
             Trata_Erros(String.Format("{0}{1}Natureza do Evento: {2}", ex.Message, vbNewLine, NomeProcedure), Name, Nothing)
+        Finally
+            Fechar_Recordset(rst_Revenda)
         End Try
 
     End Sub
