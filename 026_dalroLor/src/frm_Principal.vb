@@ -315,7 +315,7 @@ Partial Public Class frm_Principal
         '
         Me.btn_Funcionarios_Expediente.Name = "btn_Funcionarios_Expediente"
         Me.btn_Funcionarios_Expediente.Size = New System.Drawing.Size(341, 26)
-        Me.btn_Funcionarios_Expediente.Tag = "frm_Concorrente"
+        Me.btn_Funcionarios_Expediente.Tag = "frm_FuncionariosExpediente"
         Me.btn_Funcionarios_Expediente.Text = "Funcionários - Expediente"
         '
         'mnu_Faturamento_Cadastros_Transportador
