@@ -24,7 +24,8 @@ Public Class frm_Produto_Produzido_Custos_Agregados
     ''' </summary>
     Dim ed_Entidade As TextBox = New TextBox
     ''' <summary>
-    ''' This flag is True only after the percentage field has validated with a value above zero.
+    ''' This flag is True only after the percentage field has validated, or the save key has
+    ''' recalculated the value, with a percentage above zero. A new entry clears it.
     ''' Gravar uses it to decide whether VL_CUSTO is already a total.
     ''' </summary>
     Private ehCalculadoPorcentagem As Boolean = False
@@ -284,6 +285,7 @@ Public Class frm_Produto_Produzido_Custos_Agregados
             lbl_Custo_Agregado.Text = ""
             txt_Percentual_Custo.Text = "0,00"
             txt_Valor_Custo.Text = "0,00"
+            ehCalculadoPorcentagem = False
             ed_Item.Text = dgv_Detalhamento.Rows.Count + 1
             Controla_Botoes(1)
         Catch Ex As Exception
@@ -346,6 +348,7 @@ Public Class frm_Produto_Produzido_Custos_Agregados
 
                 If TbProduto_Produzido.State = 0 Then
                     Dim _sql As String = "SELECT * FROM DBO.TBL_PRODUTO_PRODUZIDO_CUSTOS_AGREGADOS WHERE (CD_ORDEM_PRODUCAO = " & Valor_Sql(ed_Entrada.Text) & ") AND CD_PRODUTO_PRODUZIDO = " & Valor_Sql(ed_Item_Producao.Text) & " AND CD_CUSTO_AGREGADO = " & Valor_Sql(txt_Custo_Agregado.Text)
+                    If lbl_ID.Text <> 0 Then _sql = "SELECT * FROM DBO.TBL_PRODUTO_PRODUZIDO_CUSTOS_AGREGADOS WHERE CD_ID = " & Valor_Sql(lbl_ID.Text)
                     TbProduto_Produzido.Open(_sql, , CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockPessimistic)
                     _sql = String.Empty
                 End If
@@ -353,12 +356,13 @@ Public Class frm_Produto_Produzido_Custos_Agregados
                 If TbProduto_Produzido.RecordCount = 0 Then
                     TbProduto_Produzido.AddNew()
                 Else
-                    ' An existing row for the same order, product and cost is overwritten only
-                    ' when a saved record is loaded (lbl_ID not zero). On a new entry it is
+                    ' A saved record (lbl_ID not zero) is read by its CD_ID and overwritten. On a
+                    ' new entry, an existing row for the same order, product and cost is
                     ' reported as a duplicate and nothing is written.
                     If lbl_ID.Text = 0 Then
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Custo_Agregado, "Campo Custo Agregado já cadastrado.", ErrorIconAlignment.MiddleLeft)
                         lbl_Custo_Agregado.Text = ""
+                        TbProduto_Produzido.Close()
                         Exit Sub
                     End If
                 End If
@@ -368,7 +372,8 @@ Public Class frm_Produto_Produzido_Custos_Agregados
                 TbProduto_Produzido.Fields("CD_CUSTO_AGREGADO").Value = txt_Custo_Agregado.Text
                 TbProduto_Produzido.Fields("PR_CUSTO").Value = FormatDecimalValue(txt_Percentual_Custo.Text)
 
-                ' ehCalculadoPorcentagem is set only by the percentage field's Validating handler.
+                ' ehCalculadoPorcentagem is set by the percentage field's Validating handler and
+                ' by the save key.
                 ' When it is set, the value was already derived from the percentage, so it is
                 ' stored as the total without multiplying again.
                 If ehCalculadoPorcentagem Then
@@ -460,16 +465,19 @@ Public Class frm_Produto_Produzido_Custos_Agregados
                 End If
 
 
+                TbProduto_Produzido.Close()
                 TbProduto_Produzido = Nothing
 
                 Carrega_Dados_Cabecalho()
 
                 Controla_Botoes(4)
+                Loading_Fim()
 
                 dgv_Produtos_Produzido.Enabled = True
 
                 frm_Principal.st_Status.Text = "Pronto."
             Else
+                TbProduto_Produzido.Close()
                 Controla_Botoes(4)
                 Carrega_Dados_Cabecalho()
                 Loading_Fim()
@@ -520,7 +528,7 @@ Public Class frm_Produto_Produzido_Custos_Agregados
                 frm_Principal.st_Status.Text = "Aguarde... Excluíndo Dados."
                 Application.DoEvents()
 
-                ' With a numeric cost code, the row deleted is the detail grid's current CD_ID,
+                ' With a numeric cost code, the row deleted is the loaded record's CD_ID,
                 ' not the typed code. The delete is also limited to this order and produced
                 ' product.
                 If IsNumeric(txt_Custo_Agregado.Text) Then
@@ -530,7 +538,7 @@ Public Class frm_Produto_Produzido_Custos_Agregados
                     Else
                         Loading_Inicia()
 
-                        CnBanco.Execute("DELETE FROM TBL_PRODUTO_PRODUZIDO_CUSTOS_AGREGADOS WHERE (CD_ORDEM_PRODUCAO = " & Valor_Sql(ed_Entrada.Text) & ") AND (CD_ID = " & Valor_Sql(dgv_Detalhamento.CurrentRow.Cells("CD_ID").Value) & ") AND (CD_PRODUTO_PRODUZIDO = " & Valor_Sql(ed_Item_Producao.Text) & ")")
+                        CnBanco.Execute("DELETE FROM TBL_PRODUTO_PRODUZIDO_CUSTOS_AGREGADOS WHERE (CD_ORDEM_PRODUCAO = " & Valor_Sql(ed_Entrada.Text) & ") AND (CD_ID = " & Valor_Sql(lbl_ID.Text) & ") AND (CD_PRODUTO_PRODUZIDO = " & Valor_Sql(ed_Item_Producao.Text) & ")")
 
                         Loading_Fim()
 
@@ -729,6 +737,9 @@ Public Class frm_Produto_Produzido_Custos_Agregados
                     Dim percentualCusto = Double.Parse(txt_Percentual_Custo.Text)
                     Dim totalValorConsumo = BuscarValorCustoTotalApontado()
                     txt_Valor_Custo.Text = String.Format("{0:N}", ((percentualCusto / 100) * totalValorConsumo))
+                    ehCalculadoPorcentagem = True
+                Else
+                    ehCalculadoPorcentagem = False
                 End If
 
                 If CDbl(txt_Valor_Custo.Text) > 0 Then
