@@ -56,6 +56,10 @@ Partial Public Class frm_Rateio_Custos
 				strCondicao = strCondicao & " AND (NR_DOCUMENTO BETWEEN " & CLng(Val(txt_NrDocumento_Inicial.Text)) & " AND " & CLng(Val(txt_NrDocumento_Final.Text)) & ")"
 			End If
 
+			If IsNumeric(txt_Empresa.Text) Then
+				strCondicao = strCondicao & " AND (CD_EMPRESA =" & txt_Empresa.Text & ")"
+			End If
+
 			If IsNumeric(txt_Filial.Text) Then
 				' Non-numeric or empty codes leave the query unfiltered by branch or partner.
 				strCondicao = strCondicao & " AND (CD_FILIAL =" & txt_Filial.Text & ")"
