@@ -12,13 +12,14 @@ Partial Public Class frm_Rateio_Custos
     Inherits System.Windows.Forms.Form
 
     Private Sub txt_Entidade_Validating(sender As Object, e As CancelEventArgs) Handles txt_Entidade.Validating
+        Dim rst_Entidades As ADODB.Recordset = Nothing
         Try
             If txt_Entidade.Text = Variaveis.txt_DescCampo Then Exit Sub
 
             If IsNumeric(txt_Entidade.Text) Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Entidade."
                 Application.DoEvents()
-                Dim rst_Entidades As New ADODB.Recordset
+                rst_Entidades = New ADODB.Recordset
                 Dim Qr_Sql As String
                 With rst_Entidades
                     .ActiveConnection = ConexaoBd.CnBanco
@@ -41,6 +42,7 @@ Partial Public Class frm_Rateio_Custos
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_Entidade, "", ErrorIconAlignment.MiddleLeft)
             End If
         Catch ex As Exception
+            Fechar_Recordset(rst_Entidades)
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -252,6 +254,7 @@ Partial Public Class frm_Rateio_Custos
 
 
         With rst_Itens_Compras
+            Try
 
             If .RecordCount > 0 Then
 
@@ -263,7 +266,9 @@ Partial Public Class frm_Rateio_Custos
                 Loop
             End If
 
-            .Close()
+            Finally
+            Fechar_Recordset(rst_Itens_Compras)
+            End Try
         End With
 
         rst_Itens_Compras = Nothing
