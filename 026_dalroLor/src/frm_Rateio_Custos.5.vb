@@ -49,7 +49,9 @@ Partial Public Class frm_Rateio_Custos
 
             ' Every UPDATE built in the loop is sent in this one Execute call, one statement per
             ' line.
-            Call ConexaoBd.CnBanco.Execute(ds_Sql_Update)
+            If Trim(ds_Sql_Update) <> "" Then
+                Call ConexaoBd.CnBanco.Execute(ds_Sql_Update)
+            End If
             ' Reloaded again so the grid shows the VL_RATEADO values just written.
             Call Carrega_Grid_Notas_Selecionadas()
 
@@ -60,7 +62,7 @@ Partial Public Class frm_Rateio_Custos
             Call Carrega_Grid_Notas()
 
         Catch ex As Exception
-
+            Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
         End Try
     End Sub
 
