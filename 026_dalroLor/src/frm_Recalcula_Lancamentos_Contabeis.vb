@@ -102,15 +102,21 @@ Public Class frm_Recalcula_Lancamentos_Contabeis
 
     ''' <summary>
     ''' Reads sales invoices whose emission date, compared as a date only, falls between the two
-    ''' typed dates, for the company and branch codes inserted as typed. It then asks for the cost
+    ''' typed dates, for the typed company and branch codes when given. It then asks for the cost
     ''' split of each CD_LANCAMENTO found. The query is built here from the form fields rather than
     ''' from the argument. An empty result makes no calls.
     ''' </summary>
     private Sub RecalcularDesdobramentoCustoNotaFiscal(filtros as String)
 
+        Dim filtroNotas As String = "(CD_LANCAMENTO > 0)"
+
+        If IsDate(txt_DtFinal.Text) Then filtroNotas = filtroNotas & " AND (CONVERT(DATE,DT_EMISSAO) BETWEEN CONVERT(DATE,'" & CDate(txt_DtInicial.Text).ToString("s") & "') AND CONVERT(DATE,'" & CDate(txt_DtFinal.Text).ToString("s") & "'))"
+        If Trim(txt_Empresa.Text) <> "" Then filtroNotas = filtroNotas & " AND (CD_EMPRESA = " & Replace(txt_Empresa.Text, ";", " OR CD_EMPRESA = ") & ")"
+        If Trim(txt_Filial.Text) <> "" Then filtroNotas = filtroNotas & " AND (CD_FILIAL = " & Replace(txt_Filial.Text, ";", " OR CD_FILIAL = ") & ")"
+
         Dim cdLancamentos As List(Of Integer) =
                 RepositorioBaseEmpresarial.ObterInstancia.BuscarTodosPorQuery(Of Integer) _
-                    ($"SELECT CD_LANCAMENTO FROM TBL_NOTAS_FATURAMENTO WHERE CONVERT(DATE,DT_EMISSAO) BETWEEN CONVERT(DATE,'{CDate(txt_DtInicial.Text).ToString("s")}') AND CONVERT(DATE,'{CDate(txt_DtFinal.Text).ToString("s")}') AND CD_EMPRESA = {txt_Empresa.Text} AND CD_FILIAL = {txt_Filial.Text}")
+                    ($"SELECT CD_LANCAMENTO FROM TBL_NOTAS_FATURAMENTO WHERE {filtroNotas}")
         ' One call per invoice code, in the order the query returns them.
         cdLancamentos.ForEach(Sub(x) Gera_Desdobramento_Custos_Automatico(0,x,0,0,0))
 
@@ -764,7 +770,7 @@ Public Class frm_Recalcula_Lancamentos_Contabeis
             ' Transfers take the codes as an IN list. For example, "1;3" becomes "CD_EMPRESA IN
             ' (1,3)".
             If Trim(txt_Empresa.Text) <> "" Then FiltroTesTrasf = FiltroTesTrasf & " AND (CD_EMPRESA IN (" & Replace(txt_Empresa.Text, ";", ",") & "))"
-            If Trim(txt_Filial.Text) <> "" Then FiltroTesTrasf = FiltroTesTrasf & " AND (CD_FILIAL IN (SELECT CD_FILIAL FROM TBL_FINANCEIRO_CONTA_CORRENTE WHERE CD_CONTA_CORRENTE IN(TBL_FINANCEIRO_CONTA_CORRENTE_TRANSFERENCIAS.CD_CONTA_CORRENTE_SAIDA, TBL_FINANCEIRO_CONTA_CORRENTE_TRANSFERENCIAS.CD_CONTA_CORRENTE_ENTRADA))) "
+            If Trim(txt_Filial.Text) <> "" Then FiltroTesTrasf = FiltroTesTrasf & " AND (CD_FILIAL IN (SELECT CD_FILIAL FROM TBL_FINANCEIRO_CONTA_CORRENTE WHERE CD_CONTA_CORRENTE IN(TBL_FINANCEIRO_CONTA_CORRENTE_TRANSFERENCIAS.CD_CONTA_CORRENTE_SAIDA, TBL_FINANCEIRO_CONTA_CORRENTE_TRANSFERENCIAS.CD_CONTA_CORRENTE_ENTRADA) AND CD_FILIAL IN (" & Replace(txt_Filial.Text, ";", ",") & "))) "
             If Not chk_LimparLancamentosInformadosManualmente.Checked Then
                 ' Transfers are matched to ledger rows by CD_TRANSFERENCIA, which is stored in the
                 ' ledger's CD_LANCAMENTO under origin 4.
@@ -1026,7 +1032,7 @@ Public Class frm_Recalcula_Lancamentos_Contabeis
 
             If Trim(txt_DtFinal.Text) <> "" Then
                 If Format_Data(txt_DtFinal, txt_DtFinal.Text) = False Then e.Cancel = True : Exit Sub
-                If Not IsDate(txt_DtFinal.Text) Then txt_DtFinal.Text = txt_DtFinal.Text
+                If Not IsDate(txt_DtInicial.Text) Then txt_DtInicial.Text = txt_DtFinal.Text
             Else
                 txt_DtFinal.Text = ""
                 Provider_Erro(frm_Principal.ErrorProvider, txt_DtFinal, "", ErrorIconAlignment.MiddleLeft)
@@ -1274,7 +1280,7 @@ Public Class frm_Recalcula_Lancamentos_Contabeis
         Catch ex As Exception : Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         Finally
 
-            TbCont.Close()
+            Fechar_Recordset(TbCont)
             TbCont = Nothing
 
         End Try
