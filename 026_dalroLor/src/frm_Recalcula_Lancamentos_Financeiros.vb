@@ -425,10 +425,8 @@ Public Class frm_Recalcula_Lancamentos_Financeiros
             repositorio.Query(sql)
 
         Catch eErro As Exception
-            ' The error is reported here and not rethrown, so the caller goes on to its next step.
-            Trata_Erros(eErro.Message & vbNewLine & "Natureza Do Evento: " & _
-                        System.Reflection.MethodBase.GetCurrentMethod.Name, _
-                        Me.Name, Nothing)
+            ' The error is left to the caller, which reports it and does not report success.
+            Throw
         End Try
     End Sub
 
@@ -436,9 +434,9 @@ Public Class frm_Recalcula_Lancamentos_Financeiros
         ' ********************************************************************************
         ' Rotina para Recalcular o Saldo do Limite de Credito para as Contas a Receber Proveniente da Nota de Faturamento.
         ' ********************************************************************************
+        Dim Consulta As New ADODB.Recordset
         Try
             Dim Sql As String
-            Dim Consulta As New ADODB.Recordset
 
             ' Montando o Filtro de Pesquisa
             frm_Principal.st_Status.Text = "Aguarde... Montando Filtros Contas a Receber NF."
@@ -520,6 +518,7 @@ Public Class frm_Recalcula_Lancamentos_Financeiros
 
             ' Fim do Recalculo dos Lançamentos contabeis.
         Catch eErro As Exception
+            Fechar_Recordset(Consulta)
             Trata_Erros(eErro.Message & vbNewLine & "Natureza do Evento: " & _
                         System.Reflection.MethodBase.GetCurrentMethod.Name, _
                         Me.Name)
@@ -945,8 +944,8 @@ Public Class frm_Recalcula_Lancamentos_Financeiros
                     e.Cancel = True
                     Exit Sub
                 Else
-                    If Not IsDate(txt_DtFinal.Text) Then
-                        txt_DtFinal.Text = txt_DtFinal.Text
+                    If Not IsDate(txt_DtInicial.Text) Then
+                        txt_DtInicial.Text = txt_DtFinal.Text
                     End If
                 End If
             Else
@@ -1135,11 +1134,11 @@ Public Class frm_Recalcula_Lancamentos_Financeiros
                 With Consulta
                     .ActiveConnection = CnBanco
                     .CursorLocation = ADODB.CursorLocationEnum.adUseClient
-                    ' The branch is looked up under Codigo_Empresa, not under the company typed in
-                    ' txt_Empresa.
+                    ' The branch is looked up under the company typed in txt_Empresa when it is a
+                    ' single code, and under Codigo_Empresa otherwise.
                     Sql = "SELECT DS_FILIAL FROM DBO.TBL_EMPRESAS_FILIAIS " & _
                           "WHERE CD_FILIAL = " & txt_Filial.Text & _
-                          " AND CD_EMPRESA = " & Codigo_Empresa
+                          " AND CD_EMPRESA = " & If(IsNumeric(txt_Empresa.Text), txt_Empresa.Text, CStr(Codigo_Empresa))
                     .Open(Sql, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockReadOnly)
                     Sql = ""
 
