@@ -80,8 +80,10 @@ Public Class frm_Recalcula_Ressarcimento_ICMS_ST
             Dim dataInicial As Date
             Dim dataFinal As Date
 
-            Date.TryParse(txt_DtInicial.Text, dataInicial)
-            Date.TryParse(txt_DtFinal.Text, dataFinal)
+            If Not Date.TryParse(txt_DtInicial.Text, dataInicial) OrElse Not Date.TryParse(txt_DtFinal.Text, dataFinal) Then
+                MsgBox("Informe a Data Inicial e a Data Final.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                Exit Sub
+            End If
 
             Dim r = New CalculoRessarcimentoICMSST()
             ' CInt throws on an empty or non-numeric company or branch code. Control then goes to
@@ -96,6 +98,7 @@ Public Class frm_Recalcula_Ressarcimento_ICMS_ST
             For Each notaVenda In notasVenda
 
                 txt_Processados.Text = "Nota de Venda: " & i & " de " & valor
+                txt_Processados.Refresh()
 
                 ' Sales invoices go through with paraNota and the other invoices with
                 ' paraOutrasEntradas. Swapping the origin values would recalculate each list under
@@ -116,6 +119,7 @@ Public Class frm_Recalcula_Ressarcimento_ICMS_ST
             For Each nota In notas
 
                 txt_Processados.Text = "Outras Notas: " & i & " de " & valor
+                txt_Processados.Refresh()
 
                 r.CalcularRessarcimentoICMSST(nota.CodigoNota, nota.CodigoFilial, OrigemCalculoRessarcimentoICMSST.paraOutrasEntradas)
 
@@ -322,8 +326,8 @@ Public Class frm_Recalcula_Ressarcimento_ICMS_ST
                 Rst_Busca.ActiveConnection = CnBanco
 
                 Rst_Busca.CursorLocation = 3
-                ' The company in this filter comes from Codigo_Empresa, not from txt_Empresa.
-                Dim Sql As String = "SELECT DS_FILIAL FROM DBO.TBL_EMPRESAS_FILIAIS WHERE CD_FILIAL = " & txt_Filial.Text & " AND CD_EMPRESA = " & Codigo_Empresa
+                ' The company in this filter comes from txt_Empresa, or from Codigo_Empresa when that field is not numeric.
+                Dim Sql As String = "SELECT DS_FILIAL FROM DBO.TBL_EMPRESAS_FILIAIS WHERE CD_FILIAL = " & txt_Filial.Text & " AND CD_EMPRESA = " & If(IsNumeric(txt_Empresa.Text), txt_Empresa.Text, CStr(Codigo_Empresa))
                 Rst_Busca.Open(Sql, System.Reflection.Missing.Value, 2, 1)
                 Sql = String.Empty
                 If Rst_Busca.RecordCount = 0 Then
