@@ -213,7 +213,7 @@ Partial Public Class frm_Receita_Realizar
     End Sub
 
     Private Sub txt_VlReceitaRealizar_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_VlReceitaRealizar.KeyPress
-        If Not IsNumeric(txt_VlReceitaRealizar.Text) Then e.Handled = True
+        If txt_VlReceitaRealizar.Text <> "" AndAlso Not IsNumeric(txt_VlReceitaRealizar.Text) Then e.Handled = True
 
         ' The box's current text is passed so NumerosD can judge the key against what was already
         ' typed.
