@@ -155,6 +155,7 @@ Partial Public Class frm_Receita_Realizar
             Select Case Nr_Regime_Apuracao_Custos
                 Case 0 'NÃO DESDOBRA CUSTOS
                     MsgBox("Filial Configurada para não Usar Desdobramento de Custos!" & vbCrLf & "Relatório não poderá ser Gerado.", vbExclamation, My.Application.Info.Title)
+                    Loading_Fim(False)
                     Exit Sub
                 ' Regime 1 reads every document source by launch date: invoices, titles, daily
                 ' entries, transfers, issued notes, service orders, CTe, PDV, invoice items,
@@ -657,6 +658,7 @@ Partial Public Class frm_Receita_Realizar
                 Ds_where_Itens = "SELECT " & Ds_group_Itens & " FROM DBO.TMP_CUSTOS WHERE CD_USUARIO = " & Codigo_Usuario & " GROUP BY " & Ds_group_Itens
                 Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, Rs_Itens, Ds_where_Itens)
                 Ds_where_Itens = String.Empty
+                Try
                 If .RecordCount > 0 Then
                     While Not .EOF
                         ' Apostrophes are doubled because the value is spliced into quoted SQL
@@ -683,7 +685,9 @@ Partial Public Class frm_Receita_Realizar
                         .MoveNext()
                     End While
                 End If
-                .Close()
+                Finally
+                Fechar_Recordset(Rs_Itens)
+                End Try
             End With
             Rs_Itens = Nothing
 
