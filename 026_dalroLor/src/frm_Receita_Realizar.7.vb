@@ -194,6 +194,8 @@ Partial Public Class frm_Receita_Realizar
 
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Colaborador, "", ErrorIconAlignment.MiddleLeft)
 
+                        .Close()
+                        frm_Principal.st_Status.Text = "Pronto."
                         Return True
 
                     Else
@@ -203,6 +205,8 @@ Partial Public Class frm_Receita_Realizar
                             txt_Colaborador.Text = ""
                             lbl_Colaborador.Text = String.Empty
                             txt_Colaborador.Focus()
+                            .Close()
+                            frm_Principal.st_Status.Text = "Pronto."
                             Return False
                         End If
 
