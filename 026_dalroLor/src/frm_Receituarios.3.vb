@@ -70,7 +70,7 @@ Partial Public Class frm_Receituarios
                         Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, 0, TbTemp, Tabela)
                         Tabela = String.Empty
                         If .RecordCount > 0 Then
-                            If String.IsNullOrEmpty(TbTemp.Fields("NR_RECEITA").Value) OrElse TbTemp.Fields("NR_RECEITA").Value = "0" Then
+                            If IsDBNull(TbTemp.Fields("NR_RECEITA").Value) OrElse String.IsNullOrEmpty(TbTemp.Fields("NR_RECEITA").Value) OrElse TbTemp.Fields("NR_RECEITA").Value = "0" Then
                                 If X_Agrupa_Produtos_Cultura = False Then
                                     frm_Principal.st_Status.Text = "Aguarde... Atualizando Dados de Receitas Crea."
                                     Application.DoEvents()
@@ -85,6 +85,8 @@ Partial Public Class frm_Receituarios
                                     Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, 0, TbTemp, Tabela)
                                     Tabela = String.Empty
                                     ConexaoBd.CnBanco.Execute($"UPDATE DBO.TBL_NOTAS_FATURAMENTO SET NR_RECEITA_AGRONOMICA = {TbTemp.Fields("NR_ULTIMA_RECEITA").Value} WHERE CD_LANCAMENTO = {frm_Notas_Faturamento.lbl_Cod.Text}")
+                                    'GRAVA A ASSINATURA DA NOTA
+                                    Procedures.GravarMD5($"CD_LANCAMENTO = {frm_Notas_Faturamento.lbl_Cod.Text}", "TBL_NOTAS_FATURAMENTO", "")
                                 Else
                                     ' LOOP para atualizar a receita por CULTURA DIFERENTE
                                     Dim TbCultura As New Recordset
