@@ -89,6 +89,7 @@ Partial Public Class frm_Receituarios
             End If
             If Not IsDBNull(TbReceituario.Fields("DS_MIP_MEP").Value) Then txt_mip_mep.Text = TbReceituario.Fields("DS_MIP_MEP").Value
             Call Controla_Botoes(4)
+            Call Loading_Fim(False)
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
             ' The method name is added to the message, so the error handler can report where the
