@@ -46,7 +46,7 @@ Partial Public Class frm_Receituarios
             _repositorioEmpresa = New EmpresaRepositorio(RepositorioBaseEmpresarial.ObterInstancia)
             If frm_Chamou_Receituario = "frm_Outras_Notas" Then
                 lbl_Lancamento.Text = frm_Outras_Notas.lbl_Cod.Text
-                X_Agrupa_Produtos_Cultura = retornarValorConsulta(Of Boolean)($"SELECT X_AGRUPA_PRODUTOS_CULTURA FROM TBL_EMPRESAS_FILIAIS_RECEITAS_CREA WHERE (CD_FILIAL = {frm_Notas_Faturamento.ed_Filial.Text}) AND CD_RESPONSAVEL = {txt_RespTecnico.Text} AND (X_INATIVA = 0)", False, False)
+                X_Agrupa_Produtos_Cultura = retornarValorConsulta(Of Boolean)($"SELECT X_AGRUPA_PRODUTOS_CULTURA FROM TBL_EMPRESAS_FILIAIS_RECEITAS_CREA WHERE (CD_FILIAL = {frm_Outras_Notas.ed_Filial.Text}) AND CD_RESPONSAVEL = {txt_RespTecnico.Text} AND (X_INATIVA = 0)", False, False)
                 Gera_Receituario_Outras_Notas()
             End If
 
