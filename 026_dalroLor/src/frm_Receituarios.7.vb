@@ -88,18 +88,21 @@ Partial Public Class frm_Receituarios
 
                         End If
 
-                        If Not IsDBNull(RsCultura.Fields("CD_MODALIDADE_APLICACAO").Value) AndAlso RsCultura.Fields("CD_MODALIDADE_APLICACAO").Value > 0 Then
+                        If RsCultura.RecordCount > 0 AndAlso Not IsDBNull(RsCultura.Fields("CD_MODALIDADE_APLICACAO").Value) AndAlso RsCultura.Fields("CD_MODALIDADE_APLICACAO").Value > 0 Then
                             FuncoesPraticagem.BuscaNomePesquisaSecundaria(CStr(RsCultura.Fields("CD_MODALIDADE_APLICACAO").Value), "TBL_MODALIDADE_APLICACAO", lbDescricaoModalidadeAplicacao, txtModalidade, "DS_MODALIDADE", "CD_ID", "", True, False)
                         Else
+                            txtModalidade.Text = ""
                             ChamarFormularioModalidadeAplicacao()
                         End If
 
-                        If Not IsDBNull(RsCultura.Fields("DS_MIP_MEP").Value) Then
+                        If RsCultura.RecordCount > 0 AndAlso Not IsDBNull(RsCultura.Fields("DS_MIP_MEP").Value) Then
                             txt_mip_mep.Text = RsCultura.Fields("DS_MIP_MEP").Value
+                        Else
+                            txt_mip_mep.Text = ""
                         End If
 
                         Dim cdModalidadeAplicacao = String.Empty
-                        cdModalidadeAplicacao = If(txtModalidade.Text = "", "null", txtModalidade.Text)
+                        cdModalidadeAplicacao = If(txtModalidade.Text = "", "null", "'" & Replace(txtModalidade.Text, "'", "''") & "'")
 
                         Sql = String.Empty
                         If RsCultura.RecordCount > 0 Then
@@ -230,9 +233,9 @@ Partial Public Class frm_Receituarios
                                                                                                     "{9}" &
                                                                                                     "'{10}', " & _
                                                                                                     "{11}, " & _
-                                                                                                    "'{12}', " & _
-                                                                                                    "'{13}', " & _
-                                                                                                    "'{14}', " & _
+                                                                                                    "{12}, " & _
+                                                                                                    "{13}, " & _
+                                                                                                    "{14}, " & _
                                                                                                     "'{15}', " & _
                                                                                                     "'{16}', " & _
                                                                                                     "'{17}', " & _
@@ -261,13 +264,13 @@ Partial Public Class frm_Receituarios
                                                                             Replace(Desc_Fitoxidade, "'", "''"),
                                                                             quantidadeConsumoMaterial.nrAreaTratar.ToString().Replace(",", "."),
                                                                             Replace(Desc_Carencia, "'", "''"),
-                                                                            If(txt_RespTecnico.Text <> "", txt_RespTecnico.Text & ",",
+                                                                            If(txt_RespTecnico.Text <> "", "'" & Replace(txt_RespTecnico.Text, "'", "''") & "',",
                                                                                ""),
                                                                             Replace(Desc_Orientacoes_Manejo, "'", "''"),
                                                                             Replace(CDbl(Nr_Dosagem_Produto), ",", "."),
-                                                                            Replace(Ds_Calda_Agua, "'", "''"),
+                                                                            If(Ds_Calda_Agua = "NULL", "NULL", "'" & Replace(Ds_Calda_Agua, "'", "''") & "'"),
                                                                             Cd_Produto,
-                                                                            Replace(Ds_Principio_Ativo, "'", "''"),
+                                                                            If(Ds_Principio_Ativo = "NULL", "NULL", "'" & Replace(Ds_Principio_Ativo, "'", "''") & "'"),
                                                                             Replace(cdAreaTratarSiga, "'", "''"),
                                                                             Replace(cdCulturaSiga, "'", "''"),
                                                                             Replace(cdDiagnosticoSiga, "'", "''"),
@@ -393,7 +396,7 @@ Partial Public Class frm_Receituarios
                                                                                                     "NR_DOSAGEM_PRODUTO " & _
                                                                                                      "FROM DBO.SEL_GERA_RECEITUARIO_FATURAMENTO " & _
                                                                                                                 "WHERE (CD_MATERIAL = {4}) AND (CD_LANCAMENTO = {5}) AND (CD_ITEM = {6})",
-                                                                            If(txt_RespTecnico.Text <> "", txt_RespTecnico.Text & ",",
+                                                                            If(txt_RespTecnico.Text <> "", "'" & Replace(txt_RespTecnico.Text, "'", "''") & "',",
                                                                                ""),
                                                                             cdModalidadeAplicacao,
                                                                             Replace(
@@ -412,7 +415,7 @@ Partial Public Class frm_Receituarios
                         RsCultura.Close()
 
                     Else
-                        Dim cdModalidadeAplicacao = If(txtModalidade.Text = "", "null", txtModalidade.Text)
+                        Dim cdModalidadeAplicacao = If(txtModalidade.Text = "", "null", "'" & Replace(txtModalidade.Text, "'", "''") & "'")
 
                         Dim QtdeUnidadeConvertida = GerarUnidadeConvertida(quantidadeConsumoMaterial)
 
@@ -523,7 +526,7 @@ Partial Public Class frm_Receituarios
                                                                                                     "NR_DOSAGEM_PRODUTO " &
                                                                                                     "FROM DBO.SEL_GERA_RECEITUARIO_FATURAMENTO " &
                                                                                                     "WHERE (CD_MATERIAL = {4}) AND (CD_LANCAMENTO = {5}) AND (CD_ITEM = {6})",
-                                                                            If(txt_RespTecnico.Text <> "", txt_RespTecnico.Text & ",",
+                                                                            If(txt_RespTecnico.Text <> "", "'" & Replace(txt_RespTecnico.Text, "'", "''") & "',",
                                                                                ""),
                                                                             cdModalidadeAplicacao,
                                                                             Replace(CStr(Convert.ToDouble(QtdeUnidadeConvertida.nrQuantidadeASerConsumida)),
