@@ -45,6 +45,7 @@ Partial Public Class frm_Receituarios
                         Cod_Material = .Fields("CD_MATERIAL").Value
 
                         Dim cd_item As Integer = rs.Fields("CD_ITEM").Value
+                        Desc_CdDosagem = ""
 
                         Dim quantidadeConsumido As New QuantidadeConsumoConvertidaSiga()
                         quantidadeConsumido.cdMaterial = rs.Fields("CD_MATERIAL").Value
@@ -81,7 +82,7 @@ Partial Public Class frm_Receituarios
 
                             ChamarFormularioModalidadeAplicacao()
 
-                            If Not IsDBNull(rd_Cultura.Fields("DS_MIP_MEP").Value) Then
+                            If rd_Cultura.RecordCount > 0 AndAlso Not IsDBNull(rd_Cultura.Fields("DS_MIP_MEP").Value) Then
                                 txt_mip_mep.Text = rd_Cultura.Fields("DS_MIP_MEP").Value.trim
                             End If
 
