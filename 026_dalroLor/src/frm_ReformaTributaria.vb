@@ -123,6 +123,10 @@ Public Class frm_ReformaTributaria
             If Not String.IsNullOrWhiteSpace(txtClassificacaoTributariaIBSCBS.Text) Then
                 Dim codigoInterno As Integer
                 If Integer.TryParse(txtClassificacaoTributariaIBSCBS.Text, codigoInterno) AndAlso codigoInterno > 0 Then
+                    If _contexto.BuscarTodosRegistros(Of Mivorio.Empresarial.Entities.Contabilidade.ClassificacaoTributaria)(Function(x) x.CodigoId = codigoInterno).FirstOrDefault() Is Nothing Then
+                        Call Provider_Erro(frm_Principal.ErrorProvider, txtClassificacaoTributariaIBSCBS, "Nenhum Registro com este Código", ErrorIconAlignment.MiddleLeft)
+                        Exit Sub
+                    End If
                     codigoClassificacaoIbsCbs = codigoInterno
                 Else
                     codigoClassificacaoIbsCbs = Nothing
@@ -161,6 +165,7 @@ Public Class frm_ReformaTributaria
             For Each row As DataGridViewRow In dgv_Natureza.Rows
                 Dim cmeRow = TryCast(row.DataBoundItem, Contabilidade.Cme)
                 If cmeRow IsNot Nothing AndAlso cmeRow.CodigoCme = codigoCmeSelecionado Then
+                    dgv_Natureza.CurrentCell = row.Cells(dgv_Natureza.Columns.GetFirstColumn(DataGridViewElementStates.Visible).Index)
                     row.Selected = True
                     Exit For
                 End If
@@ -325,8 +330,9 @@ Public Class frm_ReformaTributaria
 
                     Variaveis.frm_Nome = Me.Name & "_ClassificacaoTributariaCstIbsCbs"
 
-                    Dim fPesq As New frm_PesqClassificacaoTributariaCstIbsCbs
-                    fPesq.ShowDialog()
+                    Using fPesq As New frm_PesqClassificacaoTributariaCstIbsCbs
+                        fPesq.ShowDialog()
+                    End Using
                 Else
                     lblClassificacaoTributariaIBSCBS.Text = ""
                 End If
@@ -339,8 +345,8 @@ Public Class frm_ReformaTributaria
                 .FirstOrDefault()
 
             If classificacao Is Nothing Then
-                ' An unknown code keeps its text and only shows the error icon. Save does not
-                ' repeat this lookup and stores any positive number.
+                ' An unknown code keeps its text and only shows the error icon. Save repeats
+                ' this lookup and does not store an unknown code.
                 Call Provider_Erro(frm_Principal.ErrorProvider, txtClassificacaoTributariaIBSCBS, "Nenhum Registro com este Código", ErrorIconAlignment.MiddleLeft)
                 Exit Sub
             End If
@@ -370,8 +376,9 @@ Public Class frm_ReformaTributaria
 
                     Variaveis.frm_Nome = Me.Name & "_IndicadorOperacao"
 
-                    Dim fPesq As New frm_PesqCodigoIndicadorOperacao
-                    fPesq.ShowDialog()
+                    Using fPesq As New frm_PesqCodigoIndicadorOperacao
+                        fPesq.ShowDialog()
+                    End Using
                 Else
                     lblCodigoIndicadorOperacao.Text = ""
                 End If
@@ -466,6 +473,7 @@ Public Class frm_ReformaTributaria
 
     Private Sub LimparCamposNatureza()
         txtClassificacaoTributariaIBSCBS.Text = "" : lblClassificacaoTributariaIBSCBS.Text = ""
+        txtCodigoIndicadorOperacao.Text = "" : lblCodigoIndicadorOperacao.Text = ""
         cmbCalcularIBSUf.SelectedIndex = 0
         cmbCalcularIBSMunicipal.SelectedIndex = 0
         cmbCalcularCBS.SelectedIndex = 0
