@@ -138,7 +138,7 @@ Partial Public Class frm_Regra
                 Me.Text = "Regra Cálculo Receita do PIS"
             Case = "frm_CME_Regra_Base_PIS"
                 txt_Formula.ContextMenuStrip = mnu_Impostos
-                Me.Text = "Regra Cálculo Valor do PIS"
+                Me.Text = "Regra Base de Cálculo do PIS"
             Case = "frm_CME_Regra_Valor_Cofins"
                 txt_Formula.ContextMenuStrip = mnu_Impostos
                 Me.Text = "Regra Cálculo Valor do Cofins"
@@ -168,7 +168,7 @@ Partial Public Class frm_Regra
             Case = "frm_CME_Regra_Base_Cofins"
 
                 txt_Formula.ContextMenuStrip = mnu_Impostos
-                Me.Text = "Regra Cálculo Valor do Cofins"
+                Me.Text = "Regra Base de Cálculo do Cofins"
 
             Case = "frm_Ordem_Servico_Servicos_Regra_OBS" 'Observação
                 txt_Formula.ContextMenuStrip = mnu_Ordem_Servico_Observacao_Servico
