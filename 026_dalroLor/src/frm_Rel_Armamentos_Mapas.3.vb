@@ -158,8 +158,8 @@ Partial Public Class frm_Rel_Armamentos_Mapas
             If Not String.IsNullOrEmpty(txtEntidade.Text) Then
                 sFiltroEntidadeFaturamento = String.Format(" AND (CD_CLIENTE IN ({0}))", String.Join(",", txtEntidade.Text.Split(";"c).Where(Function(x) IsNumeric(x))))
                 sFiltroEntidade = String.Format(" AND (CD_ENTIDADE IN ({0}))", String.Join(",", txtEntidade.Text.Split(";"c).Where(Function(x) IsNumeric(x))))
-                sFiltroDataEmitidas += sFiltroEntidade
-                sFiltroEmpresaFilial += sFiltroEntidade
+                sFiltroDataEmitidas += String.Format(" AND (SEL_CONSULTA_ESTOQUE_SERIES_NOTAS_EMITIDAS.CD_ENTIDADE IN ({0}))", String.Join(",", txtEntidade.Text.Split(";"c).Where(Function(x) IsNumeric(x))))
+                sFiltroEmpresaFilial += String.Format(" AND (TBL_NOTAS_EMITIDAS.CD_ENTIDADE IN ({0}))", String.Join(",", txtEntidade.Text.Split(";"c).Where(Function(x) IsNumeric(x))))
             End If
             ' The range covers whole days, from midnight of the start date to 23:59:59 of the end
             ' date.
@@ -222,9 +222,9 @@ Partial Public Class frm_Rel_Armamentos_Mapas
                 ' Empresa and filial lists go to the procedure as their semicolon-joined text,
                 ' with the dates widened to whole days. The method index is passed through
                 ' unchanged.
-                CnBanco.Execute(String.Format("SP_MAPA_PF {0}, {1}, {2}, '{3} 00:00:00.000', '{4} 23:59:59.000', {5}", sEmpresas, sFiliais, Codigo_Usuario, sDtInicial, sDtFinal, cbMetodoControleNumeroSerie.SelectedIndex))
+                CnBanco.Execute(String.Format("SP_MAPA_PF '{0}', '{1}', {2}, '{3} 00:00:00.000', '{4} 23:59:59.000', {5}", sEmpresas, sFiliais, Codigo_Usuario, sDtInicial, sDtFinal, cbMetodoControleNumeroSerie.SelectedIndex))
             Else
-                CnBanco.Execute(String.Format("SP_MAPA {0}, {1}, {2}, '{3} 00:00:00.000', '{4} 23:59:59.000', {5}", sEmpresas, sFiliais, Codigo_Usuario, sDtInicial, sDtFinal, cbMetodoControleNumeroSerie.SelectedIndex))
+                CnBanco.Execute(String.Format("SP_MAPA '{0}', '{1}', {2}, '{3} 00:00:00.000', '{4} 23:59:59.000', {5}", sEmpresas, sFiliais, Codigo_Usuario, sDtInicial, sDtFinal, cbMetodoControleNumeroSerie.SelectedIndex))
             End If
             frm_Principal.st_Status.Text = "Aguarde... Gerando Dados Estoque."
             Application.DoEvents()
@@ -660,8 +660,8 @@ Partial Public Class frm_Rel_Armamentos_Mapas
                     .AppendLine("	INNER JOIN SEL_ENTIDADES ON SEL_EMPRESAS_FILIAIS.CD_ENTIDADE = SEL_ENTIDADES.CD_ENTIDADE")
                     .AppendLine("WHERE")
                     .AppendLine("	SEL_CONSULTA_ESTOQUE_SERIES_NOTAS_EMITIDAS.CD_STATUS = 2 ")
-                    ' Empresa and filial terms in this string are qualified with the view name.
-                    ' Material, group, entity and date terms are unqualified and rely on the view
+                    ' Empresa, filial and entity terms in this string are qualified with the view
+                    ' name. Material, group and date terms are unqualified and rely on the view
                     ' being the only source of those columns.
                     .AppendLine($"    AND {sFiltroDataEmitidas}")
                     .ToString()
