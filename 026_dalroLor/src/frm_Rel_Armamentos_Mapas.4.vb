@@ -6,13 +6,13 @@ Partial Public Class frm_Rel_Armamentos_Mapas
 #Region "Filtro Personalizado"
 
     Private Sub GerarValorInicialMunicaoRetroativo(filtroCalibre As String, dataInicial As String)
-        Dim DtInicioRetroativo As DateTime = Convert.ToDateTime(dataInicial).AddDays(-1)
+        Dim DtInicioRetroativo As DateTime = Convert.ToDateTime(dataInicial).Date
 
         Dim Sql = New StringBuilder()
 
         Sql.AppendLine($"DECLARE @CD_EMPRESA INT = {Variaveis.Codigo_Empresa}")
         Sql.AppendLine($"DECLARE @CD_FILIAL INT = {Variaveis.Codigo_Filial}")
-        Sql.AppendLine($"DECLARE @DT_HORA_LCTO_INICIO DATETIME = '{DtInicioRetroativo}'")
+        Sql.AppendLine($"DECLARE @DT_HORA_LCTO_INICIO DATETIME = '{DtInicioRetroativo.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture)}'")
         Sql.AppendLine("")
         Sql.AppendLine("")
         Sql.AppendLine("SELECT")
@@ -25,7 +25,7 @@ Partial Public Class frm_Rel_Armamentos_Mapas
         Sql.AppendLine("LEFT JOIN TBL_CALIBRES_ARMAMENTOS AS CALIBRE ON ARMAMENTO.CD_CALIBRE = CALIBRE.CD_CODIGO")
         Sql.AppendLine("LEFT JOIN TBL_GRUPO_MAPA_ARMAMENTO AS GRUPO ON ARMAMENTO.CD_GRUPO_MAPA_ARMAMENTO = GRUPO.CD_CODIGO")
         Sql.AppendLine("LEFT JOIN TBL_TIPO_ARMAMENTO AS TIPO ON ARMAMENTO.CD_TIPO_ARMAMENTO = TIPO.CD_CODIGO")
-        Sql.AppendLine("WHERE KARDEX.DT_HORA_LCTO <= @DT_HORA_LCTO_INICIO")
+        Sql.AppendLine("WHERE KARDEX.DT_HORA_LCTO < @DT_HORA_LCTO_INICIO")
         Sql.AppendLine("AND KARDEX.CD_EMPRESA = @CD_EMPRESA AND KARDEX.CD_FILIAL = @CD_FILIAL")
         Sql.AppendLine("AND MATERIAL.CD_CONTROLE_ARMAMENTO = 2")
 
@@ -139,7 +139,7 @@ Partial Public Class frm_Rel_Armamentos_Mapas
             txt_DtInicial.Text = Mid(frm_Principal.st_Periodo.Text, 1, 10)
             txt_DtFinal.Text = Mid(frm_Principal.st_Periodo.Text, 14, 24)
 
-            Select Case cmb_Relatorio.Text
+            Select Case If(tipoRelatorio <> "", tipoRelatorio, cmb_Relatorio.Text)
                 Case "Inventário"
                     txt_DtInicial.Text = txt_DtFinal.Text
             End Select
