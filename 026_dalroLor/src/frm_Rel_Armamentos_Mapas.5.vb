@@ -36,6 +36,7 @@ Partial Public Class frm_Rel_Armamentos_Mapas
                 ' and CD_CONTROLE_ARMAMENTO > 0 keeps only armament-controlled materials.
                 Cmd = "SELECT DS_MATERIAL FROM DBO.SEL_MATERIAIS WHERE (CD_MATERIAL = " & txt_Produto.Text & ") And (CD_FILIAL_MATERIAL Is NULL Or CD_FILIAL_MATERIAL = '' OR ';' + REPLACE(CD_FILIAL_MATERIAL,' ','') + ';' LIKE '%;" & Codigo_Filial & ";%')  AND  CD_CONTROLE_ARMAMENTO > 0"
 
+                Try
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Name, 0, Rec_Pesquisa, Cmd)
 
                 Cmd = String.Empty
@@ -51,10 +52,12 @@ Partial Public Class frm_Rel_Armamentos_Mapas
 
                     Provider_Erro(frm_Principal.ErrorProvider, txt_Produto, "", ErrorIconAlignment.MiddleLeft)
                 End If
-                ' The recordset is closed before the reference is dropped. An exception thrown
-                ' earlier skips both steps.
-                Rec_Pesquisa.Close()
-                Rec_Pesquisa = Nothing
+                Finally
+                    ' The recordset is closed before the reference is dropped, also when an
+                    ' exception is thrown earlier.
+                    Fechar_Recordset(Rec_Pesquisa)
+                    Rec_Pesquisa = Nothing
+                End Try
             Else
                 If txt_Produto.Text <> "" Then
                     ' Free text without ';' opens the material search. Afterwards, anything that
@@ -345,6 +348,8 @@ Partial Public Class frm_Rel_Armamentos_Mapas
         Dim relatorioAUsar = If(cmb_Relatorio.Text = "Estoque Armamento Mapa - Polícia Federal", "relatorioMapaPoliciaFederal", "relatorioMapaPoliciaFederal")
 
         If System.IO.File.Exists($"{My.Application.Info.DirectoryPath}\rpt\personalizado\{relatorioAUsar}.lay") Then
+            report.Load($"{My.Application.Info.DirectoryPath}\rpt\personalizado\{relatorioAUsar}.lay")
+        Else
             report.Load($"{My.Application.Info.DirectoryPath}\rpt\grafico\{relatorioAUsar}.lay")
         End If
 
