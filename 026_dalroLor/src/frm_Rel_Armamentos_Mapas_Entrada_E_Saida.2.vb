@@ -52,6 +52,7 @@ Partial Public Class frm_Rel_Armamentos_Mapas_Entrada_E_Saida
                         ' caught by this handler's Try.
                         Call ArmamentoMapaEntradaSaida()
                     Case Cd_Sair
+                        Me.Close()
                     ' Escape closes the form whatever shortcut keys Variaveis defines.
                     Case Keys.Escape
                         Me.Close()
