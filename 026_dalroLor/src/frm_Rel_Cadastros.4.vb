@@ -161,8 +161,8 @@ Partial Public Class frm_Rel_Cadastros
                      ' This takes characters 0-1 as the day and 3-4 as the month, so it expects
                      ' dd/MM text. For example, "15/03/2024" gives month 03 and day 15. Text
                      ' shorter than five characters throws, and the Catch below handles it.
-                     Formula = Formula & " AND MONTH({SEL_ENTIDADES.DT_ANIVERSARIO}) >= " & txt_DtInicial.Text.Substring(3, 2) & " AND DAY({SEL_ENTIDADES.DT_ANIVERSARIO}) >= " & txt_DtInicial.Text.Substring(0, 2)
-                     Formula = Formula & " AND MONTH({SEL_ENTIDADES.DT_ANIVERSARIO}) <= " & txt_DtFinal.Text.Substring(3, 2) & " AND DAY({SEL_ENTIDADES.DT_ANIVERSARIO}) <= " & txt_DtFinal.Text.Substring(0, 2)
+                     Formula = Formula & " AND (MONTH({SEL_ENTIDADES.DT_ANIVERSARIO}) * 100 + DAY({SEL_ENTIDADES.DT_ANIVERSARIO})) >= " & (CInt(txt_DtInicial.Text.Substring(3, 2)) * 100 + CInt(txt_DtInicial.Text.Substring(0, 2))).ToString()
+                     Formula = Formula & " AND (MONTH({SEL_ENTIDADES.DT_ANIVERSARIO}) * 100 + DAY({SEL_ENTIDADES.DT_ANIVERSARIO})) <= " & (CInt(txt_DtFinal.Text.Substring(3, 2)) * 100 + CInt(txt_DtFinal.Text.Substring(0, 2))).ToString()
                End Select
 
             Case "Fornecedores"
