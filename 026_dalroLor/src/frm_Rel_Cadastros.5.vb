@@ -50,7 +50,7 @@ Partial Public Class frm_Rel_Cadastros
         Ds_Formula = Ds_Formula & " AND {SEL_USUARIOS.CD_ENTIDADE} = " & txt_Entidade.Text
       End If
 
-      If Trim(txt_Vendedor.Text) <> "" Then
+      If Trim(txt_Usuario_Compromisso.Text) <> "" Then
         Ds_Formula = Ds_Formula & " AND {SEL_USUARIOS.CD_CODUSUARIO} = " & txt_Usuario_Compromisso.Text
       End If
 
