@@ -53,6 +53,7 @@ Partial Public Class frm_Rel_Cadastros
 
                     wSql = String.Empty
 
+                    Try
                     If .RecordCount = 0 Then
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_Tipo, "Nenhum Registro com este Código.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                         ' Cancelling the Validating event keeps focus in txt_Tipo until the code
@@ -63,9 +64,11 @@ Partial Public Class frm_Rel_Cadastros
 
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_Tipo, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                     End If
+                    Finally
                     ' The recordset is closed inside the With block before the reference is
                     ' released below.
-                    .Close()
+                    Fechar_Recordset(Rst)
+                    End Try
                 End With
 
                 ' Rst is released only on the normal path. An exception from Abrir_RecordSet
