@@ -33,6 +33,7 @@ Partial Public Class frm_Rel_Cadastros
                     ' The company filter means a branch code that belongs only to another company
                     ' counts as not found.
                     Sql = "SELECT DS_FILIAL FROM DBO.TBL_EMPRESAS_FILIAIS WHERE CD_FILIAL = " & ed_Filial.Text & " AND CD_EMPRESA = " & Codigo_Empresa
+                    Try
                     Call Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, RsProduto, Sql)
                     Sql = String.Empty
 
@@ -47,14 +48,17 @@ Partial Public Class frm_Rel_Cadastros
                         lbl_Filial.Text = .Fields("DS_FILIAL").Value
                         Provider_Erro(frm_Principal.ErrorProvider, ed_Filial, Vazio, ErrorIconAlignment.MiddleLeft)
                     End If
-                    .Close()
+                    Finally
+                    Fechar_Recordset(RsProduto)
+                    End Try
                     RsProduto = Nothing
                 End With
 
             Else
-                ' Empty or non-numeric text only clears the description. Any error icon set by an
-                ' earlier failed lookup stays.
+                ' Empty or non-numeric text clears the description and any error icon set by an
+                ' earlier failed lookup.
                 lbl_Filial.Text = Vazio
+                Provider_Erro(frm_Principal.ErrorProvider, ed_Filial, Vazio, ErrorIconAlignment.MiddleLeft)
             End If
 
         Catch Ex As Exception
@@ -130,6 +134,7 @@ Partial Public Class frm_Rel_Cadastros
                     .ActiveConnection = CnBanco
                     .CursorLocation = ADODB.CursorLocationEnum.adUseClient
                     Sql = "SELECT CD_REGIAO, DS_REGIAO FROM DBO.TBL_REGIAO WHERE CD_REGIAO = " & txt_Regiao.Text
+                    Try
                     Call Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, RsProduto, Sql)
                     Sql = String.Empty
 
@@ -142,7 +147,9 @@ Partial Public Class frm_Rel_Cadastros
                         lbl_Regiao.Text = .Fields("DS_REGIAO").Value
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Regiao, Vazio, ErrorIconAlignment.MiddleLeft)
                     End If
-                    .Close()
+                    Finally
+                    Fechar_Recordset(RsProduto)
+                    End Try
                     RsProduto = Nothing
                 End With
 
@@ -233,6 +240,7 @@ Partial Public Class frm_Rel_Cadastros
                     ' return either an empty string or text that starts with its own connector,
                     ' such as " AND ...".
                     Sql = "SELECT CD_ENTIDADE, DS_ENTIDADE FROM DBO.TBL_ENTIDADES WHERE CD_ENTIDADE = " & txt_Transportador.Text & " AND X_Transportador = 1" & Get_Filtro_Entidade_Filial(Me)
+                    Try
                     Call Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, RsProduto, Sql)
                     Sql = String.Empty
 
@@ -243,7 +251,9 @@ Partial Public Class frm_Rel_Cadastros
                         lbl_Transportador.Text = .Fields("DS_ENTIDADE").Value
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Transportador, Vazio, ErrorIconAlignment.MiddleLeft)
                     End If
-                    .Close()
+                    Finally
+                    Fechar_Recordset(RsProduto)
+                    End Try
                     RsProduto = Nothing
                 End With
 
@@ -328,6 +338,7 @@ Partial Public Class frm_Rel_Cadastros
                     Sql = "SELECT DS_CARTEIRA FROM DBO.TBL_FINANCEIRO_CARTEIRA WHERE CD_CARTEIRA = " & txt_Carteira.Text & " AND (X_ATIVO = 1)"
                 End If
 
+                Try
                 Call Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, RsProduto, Sql)
                 Sql = String.Empty
 
@@ -338,7 +349,9 @@ Partial Public Class frm_Rel_Cadastros
                     lbl_Carteira.Text = RsProduto.Fields("DS_CARTEIRA").Value
                     Provider_Erro(frm_Principal.ErrorProvider, txt_Carteira, Vazio, ErrorIconAlignment.MiddleLeft)
                 End If
-                RsProduto.Close()
+                Finally
+                Fechar_Recordset(RsProduto)
+                End Try
                 RsProduto = Nothing
 
             Else
@@ -403,6 +416,7 @@ Partial Public Class frm_Rel_Cadastros
                     ' Any entity code is accepted here. Unlike the carrier lookup, no type flag is
                     ' tested.
                     Sql = "SELECT DS_ENTIDADE FROM DBO.TBL_ENTIDADES WHERE CD_ENTIDADE = " & txt_Vendedor_Indicador_Venda.Text
+                    Try
                     Call Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, RsProduto, Sql)
                     Sql = String.Empty
 
@@ -413,14 +427,17 @@ Partial Public Class frm_Rel_Cadastros
                         lbl_Vendedor_Indicador_Venda.Text = .Fields("DS_ENTIDADE").Value
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Vendedor_Indicador_Venda, Vazio, ErrorIconAlignment.MiddleLeft)
                     End If
-                    .Close()
+                    Finally
+                    Fechar_Recordset(RsProduto)
+                    End Try
                     RsProduto = Nothing
                 End With
 
             Else
-                ' As with the branch field, only the label is cleared here, and an earlier error
-                ' icon stays.
+                ' As with the branch field, the label and any earlier error icon are cleared
+                ' here.
                 lbl_Vendedor_Indicador_Venda.Text = Vazio
+                Provider_Erro(frm_Principal.ErrorProvider, txt_Vendedor_Indicador_Venda, Vazio, ErrorIconAlignment.MiddleLeft)
             End If
 
         Catch Ex As Exception
@@ -473,6 +490,7 @@ Partial Public Class frm_Rel_Cadastros
                     .CursorLocation = ADODB.CursorLocationEnum.adUseClient
                     ' Only the event origin table is searched, by its code column.
                     Sql = "SELECT DS_ORIGEM_EVENTOS FROM DBO.TBL_ORIGEM_EVENTOS WHERE CD_ORIGEM_EVENTOS = " & txt_Origem_Evento.Text
+                    Try
                     Call Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, RsProduto, Sql)
                     Sql = String.Empty
 
@@ -483,7 +501,9 @@ Partial Public Class frm_Rel_Cadastros
                         lbl_Origem_Evento.Text = .Fields("DS_ORIGEM_EVENTOS").Value
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Origem_Evento, Vazio, ErrorIconAlignment.MiddleLeft)
                     End If
-                    .Close()
+                    Finally
+                    Fechar_Recordset(RsProduto)
+                    End Try
                     RsProduto = Nothing
                 End With
 
