@@ -36,6 +36,7 @@ Partial Public Class frm_Rel_Cadastros
                 Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, 0, Rst, Sql)
                 Sql = String.Empty
                 If Rst.RecordCount = 0 Then
+                    lbl_Status_Evento.Text = ""
                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_Status_Evento, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
                     ' Keeps focus in the field while the code has no match.
                     e.Cancel = True
@@ -271,6 +272,7 @@ Partial Public Class frm_Rel_Cadastros
                                 ' Only CD_EVENTO is selected, so the label shows the code itself,
                                 ' not a description.
                                 lbl_Evento.Text = Rst.Fields("CD_EVENTO").Value
+                                Call Provider_Erro(frm_Principal.ErrorProvider, txt_Evento, "", ErrorIconAlignment.MiddleLeft)
                             End If
                             Rst.MoveNext()
                         End While
