@@ -31,6 +31,7 @@ Partial Public Class frm_Rel_Compras
                     ' it can be -1, which the zero test below would not treat as empty.
                     .CursorLocation = CursorLocationEnum.adUseClient
 
+                    Try
                     Dim Str_Sql As String = "SELECT DS_CONTA_GERENCIAL FROM DBO.TBL_CONTABIL_PLANO_CONTAS_GERENCIAL " &
                                          "WHERE CD_CONTA_GERENCIAL = " & txt_Conta_Gerencial.Text &
                                          " AND CD_EMPRESA = " & Variaveis.Codigo_Empresa
@@ -47,7 +48,9 @@ Partial Public Class frm_Rel_Compras
                         lbl_Conta_Gerencial.Text = .Fields("DS_CONTA_GERENCIAL").Value
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Gerencial, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
                     End If
-                    .Close()
+                    Finally
+                        Fechar_Recordset(Rst_Conta_Gerencial)
+                    End Try
                     Rst_Conta_Gerencial = Nothing
                 End With
             End If
@@ -111,6 +114,7 @@ Partial Public Class frm_Rel_Compras
                     .ActiveConnection = ConexaoBd.CnBanco
                     .CursorLocation = CursorLocationEnum.adUseClient
 
+                    Try
                     Dim Str_Sql As String = "SELECT DS_USUARIO FROM DBO.TBL_USUARIOS WHERE CD_CODUSUARIO = " & txt_Usuario.Text
                     Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, Rst_Usuario, Str_Sql)
                     Str_Sql = String.Empty
@@ -123,7 +127,9 @@ Partial Public Class frm_Rel_Compras
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Usuario, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
                     End If
 
-                    .Close()
+                    Finally
+                        Fechar_Recordset(Rst_Usuario)
+                    End Try
                     Rst_Usuario = Nothing
                 End With
             End If
@@ -226,6 +232,7 @@ Partial Public Class frm_Rel_Compras
                     .ActiveConnection = ConexaoBd.CnBanco
                     .CursorLocation = CursorLocationEnum.adUseClient
 
+                    Try
                     Dim Str_Sql As String = "SELECT DS_TIPO FROM DBO.TBL_ENTIDADES_TIPO WHERE CD_TIPO = " & txt_Tipo_Entidade.Text
                     Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, Rst_Tipo_Entidade, Str_Sql)
                     Str_Sql = String.Empty
@@ -237,7 +244,9 @@ Partial Public Class frm_Rel_Compras
                         lbl_Tipo_Entidade.Text = .Fields("DS_TIPO").Value
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Tipo_Entidade, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
                     End If
-                    .Close()
+                    Finally
+                        Fechar_Recordset(Rst_Tipo_Entidade)
+                    End Try
                     Rst_Tipo_Entidade = Nothing
                 End With
             Else
@@ -317,6 +326,7 @@ Partial Public Class frm_Rel_Compras
 
                     ' A service-order code is looked up in the SEL_ORDEM_SERVICO view, not a
                     ' table.
+                    Try
                     Dim Str_Sql As String = "SELECT CD_CLIENTE, DS_CLIENTE, DT_EMISSAO FROM DBO.SEL_ORDEM_SERVICO WHERE CD_ORDEM = " & txt_Ordem_Servico.Text
                     Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, Rst_Ordem_Servico, Str_Sql)
                     Str_Sql = String.Empty
@@ -330,7 +340,9 @@ Partial Public Class frm_Rel_Compras
                         lbl_Ordem_Servico.Text = .Fields("DS_CLIENTE").Value & " " & .Fields("DT_EMISSAO").Value
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Ordem_Servico, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
                     End If
-                    .Close()
+                    Finally
+                        Fechar_Recordset(Rst_Ordem_Servico)
+                    End Try
                     Rst_Ordem_Servico = Nothing
                 End With
             Else
