@@ -39,9 +39,9 @@ Partial Public Class frm_Rel_Compras
             ElseIf cmb_Data_Filtrar.SelectedIndex = 1 Then
                 STR_SQL = STR_SQL & " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             Else
-                ' Registration dates are compared as text in style 110 (mm-dd-yyyy), which drops
+                ' Registration dates are compared as text in style 112 (yyyymmdd), which drops
                 ' the time part.
-                STR_SQL = STR_SQL & " AND (CONVERT(VARCHAR, DT_CADASTRO, 110) BETWEEN CONVERT(VARCHAR, '" & Format(CDate(txt_DtInicial.Text), "MM-dd-yyyy") & "', 110) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "MM-dd-yyyy") & "', 110))"
+                STR_SQL = STR_SQL & " AND (CONVERT(VARCHAR, DT_CADASTRO, 112) BETWEEN '" & Format(CDate(txt_DtInicial.Text), "yyyyMMdd") & "' AND '" & Format(CDate(txt_DtFinal.Text), "yyyyMMdd") & "')"
             End If
 
             If Not Trim(ed_Empresa.Text) = "" Then
