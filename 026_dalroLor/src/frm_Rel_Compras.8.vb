@@ -147,10 +147,10 @@ Partial Public Class frm_Rel_Compras
 
                 Filtros = "(CD_ENTRADA > 0)"
 
-                ' Here the typed dates go to SQL unchanged with style 103, so they must read as
-                ' dd/mm/yyyy. The column is cast to DATE, so a row stamped at any hour of the
-                ' final day still falls inside BETWEEN.
-                Filtros = Filtros & String.Format(" AND ({0} BETWEEN CONVERT(DATETIME, '{1}', 103) AND CONVERT(DATETIME, '{2}', 103))", RetornarNomeColunaRelatorio(cmb_Data_Filtrar.SelectedIndex), txt_DtInicial.Text, txt_DtFinal.Text)
+                ' Here the typed dates are reformatted as yyyy-MM-dd for style 102, so the typed
+                ' format does not matter. The column is cast to DATE, so a row stamped at any hour
+                ' of the final day still falls inside BETWEEN.
+                Filtros = Filtros & String.Format(" AND ({0} BETWEEN CONVERT(DATETIME, '{1}', 102) AND CONVERT(DATETIME, '{2}', 102))", RetornarNomeColunaRelatorio(cmb_Data_Filtrar.SelectedIndex), Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd"), Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd"))
 
                 ' Same OR expansion as the serial number report, but only six filters apply here.
                 ' Grouping, product, lot and location codes are ignored by this report.
@@ -238,10 +238,15 @@ Partial Public Class frm_Rel_Compras
     'Mantém apenas dígitos, separadores e espaços na lista de códigos '
     Private Function Somente_Codigos(ByVal Texto As String) As String
         If Texto Is Nothing Then Return ""
-        Dim Resultado As New System.Text.StringBuilder
-        For Each Caractere As Char In Texto
-            If Char.IsDigit(Caractere) OrElse Caractere = ";"c OrElse Char.IsWhiteSpace(Caractere) Then Resultado.Append(Caractere)
+        Dim Codigos As New System.Collections.Generic.List(Of String)
+        For Each Parte As String In Texto.Split(";"c)
+            Dim Resultado As New System.Text.StringBuilder
+            For Each Caractere As Char In Parte
+                If Char.IsDigit(Caractere) OrElse Char.IsWhiteSpace(Caractere) Then Resultado.Append(Caractere)
+            Next
+            If Trim(Resultado.ToString()) <> "" Then Codigos.Add(Resultado.ToString())
         Next
-        Return Resultado.ToString()
+        If Codigos.Count = 0 Then Return "NULL"
+        Return String.Join(";", Codigos)
     End Function
 End Class
