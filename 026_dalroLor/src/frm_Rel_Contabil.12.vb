@@ -61,6 +61,7 @@ Partial Public Class frm_Rel_Contabil
                 Abrir_RecordSet(MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst_Carteira, comando)
                 comando = vbNullString
 
+                Try
                 If Rst_Carteira.RecordCount = 0 Then
 
                     Provider_Erro(frm_Principal.ErrorProvider, txt_Carteira, "Nenhum Registro com este Código.", Windows.Forms.ErrorIconAlignment.MiddleLeft)
@@ -77,9 +78,11 @@ Partial Public Class frm_Rel_Contabil
 
                 End If
 
+                Finally
                 ' The recordset is closed on both the found and not-found paths.
-                Rst_Carteira.Close()
+                Fechar_Recordset(Rst_Carteira)
                 Rst_Carteira = Nothing
+                End Try
 
             Else
 
