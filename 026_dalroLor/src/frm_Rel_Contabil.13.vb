@@ -340,9 +340,10 @@ Partial Public Class frm_Rel_Contabil
                 Rst = Nothing
 
             Else
-                ' Unlike the other boxes, the non-numeric branch here clears only the label and
-                ' leaves the error icon as it was.
+                ' As in the other boxes, the non-numeric branch clears both the label and the
+                ' error icon.
                 lbl_SerieNF.Text = ""
+                Provider_Erro(frm_Principal.ErrorProvider, txt_SerieNF, "", ErrorIconAlignment.MiddleLeft)
             End If
 
         Catch ex As Exception
@@ -427,10 +428,12 @@ Partial Public Class frm_Rel_Contabil
                     ' Writes back the code as read from the database along with its description.
                     txt_Colaborador.Text = Rst.Fields("CD_ENTIDADE").Value
                     lbl_Colaborador.Text = Rst.Fields("DS_ENTIDADE").Value
+                    Rst.Close()
 
                     Provider_Erro(frm_Principal.ErrorProvider, txt_Colaborador, "", ErrorIconAlignment.MiddleLeft)
                     Return True
                 Else
+                    Rst.Close()
                     Provider_Erro(frm_Principal.ErrorProvider, txt_Colaborador, "Nenhum Colaborador Localizado!", ErrorIconAlignment.MiddleLeft)
                     ' The box is only cleared and refocused while it is enabled, so a disabled box
                     ' keeps its text when the lookup fails.
