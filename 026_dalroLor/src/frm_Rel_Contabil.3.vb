@@ -115,7 +115,7 @@ Partial Public Class frm_Rel_Contabil
                             frm_Chamou = Mid(Me.Name, 1, 16) & "_ReceitaRealizar"
                             Ds_Formula_Relatorio = "{TMP_RECEITA_REALIZAR.CD_USUARIO} = " & Codigo_Usuario
                             If Me.cmbMetodoAnalise.SelectedIndex = 1 Then
-                                Centra_Relatorio("rel_Receita_Realizar_Custos_Realizado_Conta_Gerencial.lay", Me.Text, "RELATÓRIO DE CUSTOS ORÇADOS X CUSTOS REALIZADOS.", Nothing, "", 0)
+                                Centra_Relatorio("rel_Receita_Realizar_Custos_Realizado_Conta_Gerencial.lay", Me.Text, "RELATÓRIO DE RECEITA REALIZAR X CUSTOS REALIZADOS.", Nothing, "", 0)
                             Else
                                 Centra_Relatorio("rel_Receita_Realizar_Custos_Realizado.lay", Me.Text, "RELATÓRIO DE RECEITA REALIZAR X CUSTOS REALIZADOS.", Nothing, "", 0)
                             End If
