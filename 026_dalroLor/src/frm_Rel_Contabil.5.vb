@@ -44,11 +44,11 @@ Partial Public Class frm_Rel_Contabil
             dts_retorno = Get_Configuracoes_Empresa()
             If dts_retorno.Tables.Count > 0 Then
                 If dts_retorno.Tables(0).Rows.Count > 0 Then
-                    vcd_conta_despesas_administrativas = dts_retorno.Tables(0).Rows(0).Item("PR_DESPESAS_ADMINISTRATIVAS").ToString
-                    vcd_conta_despesas_vendas = dts_retorno.Tables(0).Rows(0).Item("PR_DESPESAS_VENDA").ToString
-                    vcd_conta_despesas_financeiras = dts_retorno.Tables(0).Rows(0).Item("PR_DESPESAS_FINANCEIRAS").ToString
+                    If Not IsDBNull(dts_retorno.Tables(0).Rows(0).Item("PR_DESPESAS_ADMINISTRATIVAS")) Then vcd_conta_despesas_administrativas = dts_retorno.Tables(0).Rows(0).Item("PR_DESPESAS_ADMINISTRATIVAS").ToString
+                    If Not IsDBNull(dts_retorno.Tables(0).Rows(0).Item("PR_DESPESAS_VENDA")) Then vcd_conta_despesas_vendas = dts_retorno.Tables(0).Rows(0).Item("PR_DESPESAS_VENDA").ToString
+                    If Not IsDBNull(dts_retorno.Tables(0).Rows(0).Item("PR_DESPESAS_FINANCEIRAS")) Then vcd_conta_despesas_financeiras = dts_retorno.Tables(0).Rows(0).Item("PR_DESPESAS_FINANCEIRAS").ToString
                     vcd_conta_provisao_csll = dts_retorno.Tables(0).Rows(0).Item("PR_PROVISAO_CSLL").ToString
-                    vcd_conta_despesas_gerais = dts_retorno.Tables(0).Rows(0).Item("PR_DESPESAS_GERAIS").ToString
+                    If Not IsDBNull(dts_retorno.Tables(0).Rows(0).Item("PR_DESPESAS_GERAIS")) Then vcd_conta_despesas_gerais = dts_retorno.Tables(0).Rows(0).Item("PR_DESPESAS_GERAIS").ToString
                 End If
             End If
 
