@@ -235,6 +235,7 @@ Partial Public Class frm_Rel_Contabil
 
 				wsql = ""
 
+				Try
 				If .RecordCount > 0 Then
 					Do While Not .EOF
 
@@ -256,7 +257,9 @@ Partial Public Class frm_Rel_Contabil
 					Loop
 				End If
 
-				.Close()
+				Finally
+					Fechar_Recordset(Rst)
+				End Try
 
 			End With
 
