@@ -322,6 +322,7 @@ Partial Public Class frm_Rel_Contabil
                                       "DS_HISTORICO = DS_HISTORICO + ' ' + DS_ENTIDADE " & _
                                   "WHERE (CD_USUARIO = " & Codigo_Usuario & ") " & _
                                   "AND (CD_HISTORICO IS NOT NULL) " & _
+                                  "AND (DS_ENTIDADE IS NOT NULL) " & _
                                   "AND ((SELECT X_ENTIDADE " & _
                                              "FROM DBO.TBL_CONTABIL_HISTORICO " & _
                                               "WHERE (CD_HISTORICO = DBO.TMP_RAZAO_CONTABIL.CD_HISTORICO)) = 1)")
