@@ -10,14 +10,14 @@ Partial Public Class frm_Rel_Contabil
     Inherits System.Windows.Forms.Form
 
     Private Sub Balancete_Saldo_Anterior()
+        Dim rs As New Recordset
+        Dim rs_Cadastro As New Recordset
         Try
 
             Dim sCmdSql As String : sCmdSql = ""
 
-            Dim rs As New Recordset
-
             ' A client-side cursor is used so RecordCount is filled before the loops test it.
-            Dim rs_Cadastro As New Recordset : rs_Cadastro.ActiveConnection = ConexaoBd.CnBanco : rs_Cadastro.CursorLocation = CursorLocationEnum.adUseClient
+            rs_Cadastro.ActiveConnection = ConexaoBd.CnBanco : rs_Cadastro.CursorLocation = CursorLocationEnum.adUseClient
 
             Call Loading_Inicia(False)
 
@@ -447,6 +447,9 @@ Partial Public Class frm_Rel_Contabil
             ' An error in any step ends up here; statements already executed remain in the
             ' temporary tables.
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            Fechar_Recordset(rs)
+            Fechar_Recordset(rs_Cadastro)
         End Try
 
     End Sub
