@@ -87,12 +87,12 @@ Public Class frm_Rel_Entregas
 
       '------------------------ EMPRESA -----------------------------------------------------------
       If Trim(ed_Empresa.Text) <> "" Then
-        Where = Where & " AND CD_EMPRESA = " & Lista_Codigos(ed_Empresa.Text, "CD_EMPRESA")
+        Where = Where & " AND (CD_EMPRESA = " & Lista_Codigos(ed_Empresa.Text, "CD_EMPRESA") & ")"
       End If
 
       '------------------------ FILIAL -------------------------------------------------------------
       If Trim(ed_Filial.Text) <> "" Then
-        Where = Where & " AND CD_FILIAL = " & Lista_Codigos(ed_Filial.Text, "CD_FILIAL")
+        Where = Where & " AND (CD_FILIAL = " & Lista_Codigos(ed_Filial.Text, "CD_FILIAL") & ")"
       End If
 
       '------------------------ ENTIDADE -----------------------------------------------------------
@@ -111,7 +111,7 @@ Public Class frm_Rel_Entregas
 
       '------------------------ PONTO RETIRADA -----------------------------------------------------------
       If Trim(txt_PontoRetirada.Text) <> "" Then
-        Where = Where & " AND CD_PONTO_RETIRADA = " & Lista_Codigos(txt_PontoRetirada.Text, "CD_PONTO_RETIRADA")
+        Where = Where & " AND (CD_PONTO_RETIRADA = " & Lista_Codigos(txt_PontoRetirada.Text, "CD_PONTO_RETIRADA") & ")"
       End If
 
       '------------------------ STATUS ENTREGA -----------------------------------------------------------
