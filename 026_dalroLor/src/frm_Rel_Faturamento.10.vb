@@ -100,7 +100,7 @@ Partial Public Class frm_Rel_Faturamento
         sql.AppendLine("       PEDIDOS.NR_QUANTIDADE,")
         sql.AppendLine("       PEDIDOS.VL_UNITARIO,")
         sql.AppendLine("    (CASE")
-        sql.AppendLine("            WHEN FORMAS_PAGAMENTO.VL_VALOR IS NOT NULL THEN SUM(((ISNULL(PARCELAS.VL_PARCELA, FORMAS_PAGAMENTO.VL_VALOR) / PEDIDOS.VL_TOTAL) * PEDIDOS.VL_TOTAL_ITEM))")
+        sql.AppendLine("            WHEN FORMAS_PAGAMENTO.VL_VALOR IS NOT NULL THEN ISNULL(SUM(((ISNULL(PARCELAS.VL_PARCELA, FORMAS_PAGAMENTO.VL_VALOR) / NULLIF(PEDIDOS.VL_TOTAL, 0)) * PEDIDOS.VL_TOTAL_ITEM)), 0)")
         sql.AppendLine("            ELSE SUM(PEDIDOS.VL_TOTAL_ITEM)")
         sql.AppendLine("        END) VL_TOTAL_ITEM,       ")
         sql.AppendLine("       PEDIDOS.VL_FRETE,")
