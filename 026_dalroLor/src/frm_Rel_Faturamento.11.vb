@@ -400,9 +400,9 @@ Partial Public Class frm_Rel_Faturamento
                         Ds_Filtro_Relatorio = Ds_Filtro_Relatorio & "' & Chr(13) & 'Classificação Entidade: " & txt_Classificacao.Text & " - " & lbl_Classificacao.Text
                     End If
 
-                    If IsNumeric(txt_NrMelhor_Dia.Text) Then
-                        Filtro = Filtro & " AND (NR_MELHOR_DIA = " & Replace(txt_NrMelhor_Dia.Text, ";", " OR NR_MELHOR_DIA = ") & ")"
-                        Filtro_Transacao = Filtro_Transacao & " AND (NR_MELHOR_DIA = " & Replace(txt_NrMelhor_Dia.Text, ";", " OR NR_MELHOR_DIA = ") & ")"
+                    If Trim(txt_NrMelhor_Dia.Text) <> "" Then
+                        Filtro = Filtro & " AND (" & Filtro_Codigos("NR_MELHOR_DIA", txt_NrMelhor_Dia.Text) & ")"
+                        Filtro_Transacao = Filtro_Transacao & " AND (" & Filtro_Codigos("NR_MELHOR_DIA", txt_NrMelhor_Dia.Text) & ")"
                         Ds_Filtro_Relatorio = Ds_Filtro_Relatorio & "' & Chr(13) & 'Melhor Dia Vencimento: " & txt_NrMelhor_Dia.Text
                     End If
 
@@ -679,21 +679,22 @@ Partial Public Class frm_Rel_Faturamento
                     ' CD_USUARIO_VARIAVEL, CD_USUARIO_TODOS) in the same table. So refreshing one
                     ' mode leaves the other modes' rows in place.
                     If cmb_Exibir_Detalhamento_Contratos.SelectedIndex = 0 Then
+                        Filtro = "(1 = 1)"
 
                         Select Case cmb_Data_Filtrar.SelectedIndex
                             Case 0 'Dt Inicial
                                 If IsDate(txt_DtInicial.Text) And IsDate(txt_DtFinal.Text) Then
-                                    ' Filtro starts empty in this mode, so the first date
-                                    ' condition has no leading AND.
-                                    Filtro &= String.Format(" (DT_INICIO_FIXO BETWEEN CONVERT(DATETIME, '{0}', 102) AND CONVERT(DATETIME, '{1}', 102))", dtInicial_String, dtFinal_String)
+                                    ' Filtro starts with an always-true condition in this mode,
+                                    ' so each date condition carries a leading AND.
+                                    Filtro &= String.Format(" AND (DT_INICIO_FIXO BETWEEN CONVERT(DATETIME, '{0}', 102) AND CONVERT(DATETIME, '{1}', 102))", dtInicial_String, dtFinal_String)
                                 End If
                             Case 1 'Dt Final
                                 If IsDate(txt_DtInicial.Text) And IsDate(txt_DtFinal.Text) Then
-                                    Filtro &= String.Format(" (DT_FIM_FIXO BETWEEN CONVERT(DATETIME, '{0}', 102) AND CONVERT(DATETIME, '{1}', 102))", dtInicial_String, dtFinal_String)
+                                    Filtro &= String.Format(" AND (DT_FIM_FIXO BETWEEN CONVERT(DATETIME, '{0}', 102) AND CONVERT(DATETIME, '{1}', 102))", dtInicial_String, dtFinal_String)
                                 End If
                             Case 2 'Ambos
                                 If IsDate(txt_DtInicial.Text) And IsDate(txt_DtFinal.Text) Then
-                                    Filtro &= String.Format(" (DT_INICIO_FIXO BETWEEN CONVERT(DATETIME, '{0}', 102) AND CONVERT(DATETIME, '{1}', 102))", dtInicial_String, dtFinal_String)
+                                    Filtro &= String.Format(" AND (DT_INICIO_FIXO BETWEEN CONVERT(DATETIME, '{0}', 102) AND CONVERT(DATETIME, '{1}', 102))", dtInicial_String, dtFinal_String)
                                     Filtro &= String.Format(" AND (DT_FIM_FIXO BETWEEN CONVERT(DATETIME, '{0}', 102) AND CONVERT(DATETIME, '{1}', 102))", dtInicial_String, dtFinal_String)
                                 End If
                         End Select
@@ -898,26 +899,27 @@ Partial Public Class frm_Rel_Faturamento
                         End If
 
                     ElseIf cmb_Exibir_Detalhamento_Contratos.SelectedIndex = 2 Then
-                        ' In the combined mode, Filtro (fixed values) starts empty with the date
-                        ' condition first. Filtro_Transacao (variable values) starts with the
+                        ' In the combined mode, Filtro (fixed values) starts with an always-true
+                        ' condition. Filtro_Transacao (variable values) starts with the
                         ' entity condition. Each source has its own date columns: DT_INICIO_FIXO
                         ' and DT_FIM_FIXO for fixed rows, DT_INICIO and DT_FIM for variable rows.
+                        Filtro = "(1 = 1)"
                         Filtro_Transacao = "(CD_ENTIDADE > 0)"
 
                         Select Case cmb_Data_Filtrar.SelectedIndex
                             Case 0 'Dt Inicial
                                 If IsDate(txt_DtInicial.Text) And IsDate(txt_DtFinal.Text) Then
-                                    Filtro &= String.Format(" (DT_INICIO_FIXO BETWEEN CONVERT(DATETIME, '{0}', 102) AND CONVERT(DATETIME, '{1}', 102))", dtInicial_String, dtFinal_String)
+                                    Filtro &= String.Format(" AND (DT_INICIO_FIXO BETWEEN CONVERT(DATETIME, '{0}', 102) AND CONVERT(DATETIME, '{1}', 102))", dtInicial_String, dtFinal_String)
                                     Filtro_Transacao &= String.Format(" AND (DT_INICIO BETWEEN CONVERT(DATETIME, '{0}', 102) AND CONVERT(DATETIME, '{1}', 102))", dtInicial_String, dtFinal_String)
                                 End If
                             Case 1 'Dt Final
                                 If IsDate(txt_DtInicial.Text) And IsDate(txt_DtFinal.Text) Then
-                                    Filtro &= String.Format(" (DT_FIM_FIXO BETWEEN CONVERT(DATETIME, '{0}', 102) AND CONVERT(DATETIME, '{1}', 102))", dtInicial_String, dtFinal_String)
+                                    Filtro &= String.Format(" AND (DT_FIM_FIXO BETWEEN CONVERT(DATETIME, '{0}', 102) AND CONVERT(DATETIME, '{1}', 102))", dtInicial_String, dtFinal_String)
                                     Filtro_Transacao &= String.Format(" AND (DT_FIM BETWEEN CONVERT(DATETIME, '{0}', 102) AND CONVERT(DATETIME, '{1}', 102))", dtInicial_String, dtFinal_String)
                                 End If
                             Case 2 'Ambos
                                 If IsDate(txt_DtInicial.Text) And IsDate(txt_DtFinal.Text) Then
-                                    Filtro &= String.Format(" (DT_INICIO_FIXO BETWEEN CONVERT(DATETIME, '{0}', 102) AND CONVERT(DATETIME, '{1}', 102))", dtInicial_String, dtFinal_String)
+                                    Filtro &= String.Format(" AND (DT_INICIO_FIXO BETWEEN CONVERT(DATETIME, '{0}', 102) AND CONVERT(DATETIME, '{1}', 102))", dtInicial_String, dtFinal_String)
                                     Filtro &= String.Format(" AND (DT_FIM_FIXO BETWEEN CONVERT(DATETIME, '{0}', 102) AND CONVERT(DATETIME, '{1}', 102))", dtInicial_String, dtFinal_String)
                                     Filtro_Transacao &= String.Format(" AND (DT_INICIO BETWEEN CONVERT(DATETIME, '{0}', 102) AND CONVERT(DATETIME, '{1}', 102))", dtInicial_String, dtFinal_String)
                                     Filtro_Transacao &= String.Format(" AND (DT_FIM BETWEEN CONVERT(DATETIME, '{0}', 102) AND CONVERT(DATETIME, '{1}', 102))", dtInicial_String, dtFinal_String)
