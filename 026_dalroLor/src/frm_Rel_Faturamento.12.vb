@@ -58,7 +58,7 @@ Partial Public Class frm_Rel_Faturamento
                         End If
 
                         If cmb_Data_Filtrar.SelectedIndex <> 3 Then
-                            If clb_Periodo.SelectedItems.Count > 0 Then
+                            If clb_Periodo.CheckedItems.Count > 0 Then
                                 If clb_Periodo.GetItemChecked(0) Then
                                     Ds_Filtro_Contrato_Geral = Ds_Filtro_Contrato_Geral & "AND (X_PERIODO_JANEIRO = 1) AND (YEAR(DT_FIM_FIXO) = " & Year(CDate(Format(CDate(Mid(frm_Principal.st_Periodo.Text, 14, 24)), "yyyy-MM-dd"))) & ")"
                                 End If
@@ -308,9 +308,9 @@ Partial Public Class frm_Rel_Faturamento
                             Ds_Filtro_Relatorio = Ds_Filtro_Relatorio & "' & Chr(13) & 'Classificação Entidade: " & txt_Classificacao.Text & " - " & lbl_Classificacao.Text
                         End If
 
-                        If IsNumeric(txt_NrMelhor_Dia.Text) Then
-                            Ds_Filtro_Contrato_Geral = Ds_Filtro_Contrato_Geral & " AND (NR_MELHOR_DIA = " & Replace(txt_NrMelhor_Dia.Text, ";", " OR NR_MELHOR_DIA = ") & ")"
-                            Ds_Filtro_Contrato = Ds_Filtro_Contrato + " AND (NR_MELHOR_DIA = " & Replace(txt_NrMelhor_Dia.Text, ";", " OR NR_MELHOR_DIA = ") & ")"
+                        If Trim(txt_NrMelhor_Dia.Text) <> "" Then
+                            Ds_Filtro_Contrato_Geral = Ds_Filtro_Contrato_Geral & " AND (NR_MELHOR_DIA = " & Lista_Codigos(txt_NrMelhor_Dia.Text, "NR_MELHOR_DIA") & ")"
+                            Ds_Filtro_Contrato = Ds_Filtro_Contrato + " AND (NR_MELHOR_DIA = " & Lista_Codigos(txt_NrMelhor_Dia.Text, "NR_MELHOR_DIA") & ")"
                             Ds_Filtro_Relatorio = Ds_Filtro_Relatorio & "' & Chr(13) & 'Melhor Dia Vencimento: " & txt_NrMelhor_Dia.Text
                         End If
 
