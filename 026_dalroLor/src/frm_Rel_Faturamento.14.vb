@@ -103,7 +103,7 @@ Partial Public Class frm_Rel_Faturamento
             frm_Principal.st_Status.Text = "Aguarde... Gerando Dados Produtos."
             Application.DoEvents()
 
-            Dim Cn_Sql_Server As New SqlClient.SqlConnection(connectionAdoNet)
+            Using Cn_Sql_Server As New SqlClient.SqlConnection(connectionAdoNet)
 
             Cn_Sql_Server.Open()
 
@@ -123,6 +123,7 @@ Partial Public Class frm_Rel_Faturamento
             cmd_Sql_Server.ExecuteNonQuery()
 
             Cn_Sql_Server.Close()
+            End Using
 
             Ds_Cmd = String.Empty
 
