@@ -168,11 +168,11 @@ Partial Public Class frm_Rel_Faturamento
                 Variaveis.Ds_Filtro_Relatorio = Variaveis.Ds_Filtro_Relatorio & "' & Chr(13) & 'UF Entidade: " & txt_UF.Text & " - " & lbl_UF.Text
                 ' Quotes are doubled so the text stays inside one SQL string literal. Each ";"
                 ' then closes that literal and opens another OR comparison, so "SP;RJ" gives
-                ' (CD_ESTADO_ENTIDADE = 'SP' OR CD_ESTADO_ENTIDADE = 'RJ'). Parts go in exactly as
-                ' typed and are not trimmed.
-                Ds_Filtro_NFV = Ds_Filtro_NFV & " AND (CD_ESTADO_ENTIDADE = '" & Replace(Replace(txt_UF.Text, "'", "''"), ";", "' OR CD_ESTADO_ENTIDADE = '") & "')"
-                Ds_Filtro_OuE = Ds_Filtro_OuE & " AND (CD_ESTADO_ENTIDADE = '" & Replace(Replace(txt_UF.Text, "'", "''"), ";", "' OR CD_ESTADO_ENTIDADE = '") & "')"
-                Ds_Filtro_NFS = Ds_Filtro_NFS & " AND (CD_ESTADO_ENTIDADE = '" & Replace(Replace(txt_UF.Text, "'", "''"), ";", "' OR CD_ESTADO_ENTIDADE = '") & "')"
+                ' (CD_ESTADO_ENTIDADE = 'SP' OR CD_ESTADO_ENTIDADE = 'RJ'). Each part is
+                ' trimmed of surrounding spaces.
+                Ds_Filtro_NFV = Ds_Filtro_NFV & " AND (CD_ESTADO_ENTIDADE = '" & String.Join("' OR CD_ESTADO_ENTIDADE = '", Array.ConvertAll(Replace(txt_UF.Text, "'", "''").Split(";"c), Function(Ds_Parte As String) Ds_Parte.Trim())) & "')"
+                Ds_Filtro_OuE = Ds_Filtro_OuE & " AND (CD_ESTADO_ENTIDADE = '" & String.Join("' OR CD_ESTADO_ENTIDADE = '", Array.ConvertAll(Replace(txt_UF.Text, "'", "''").Split(";"c), Function(Ds_Parte As String) Ds_Parte.Trim())) & "')"
+                Ds_Filtro_NFS = Ds_Filtro_NFS & " AND (CD_ESTADO_ENTIDADE = '" & String.Join("' OR CD_ESTADO_ENTIDADE = '", Array.ConvertAll(Replace(txt_UF.Text, "'", "''").Split(";"c), Function(Ds_Parte As String) Ds_Parte.Trim())) & "')"
             End If
 
             If Trim(txt_NrDocumento.Text) <> "" Then
