@@ -97,6 +97,7 @@ Partial Public Class frm_Rel_Faturamento
             Dim nCodigo As Long
             If Long.TryParse(Trim(sCodigo), nCodigo) Then lCodigos.Add(nCodigo.ToString())
         Next
+        If lCodigos.Count = 0 Then Return "NULL"
         Return Join(lCodigos.ToArray(), " OR " & sCampo & " = ")
     End Function
 #End Region
