@@ -98,10 +98,9 @@ Partial Public Class frm_Rel_Faturamento
         ' LEFT JOIN keeps payment rows that have no parcels; the ISNULL fallbacks above cover
         ' them.
         StrSQL.AppendLine("   LEFT JOIN TBL_NOTAS_FATURAMENTO_PARCELAS ON TBL_NOTAS_FATURAMENTO_FORMAS_PAGAMENTO.CD_PAGAMENTO = TBL_NOTAS_FATURAMENTO_PARCELAS.CD_PAGAMENTO")
-        ' Rows are repeated once per service item before grouping. Because items are grouped by
-        ' seller and material classification, a note with several items yields one group per
-        ' distinct pair of those values.
-        StrSQL.AppendLine("   JOIN TBL_NOTAS_FATURAMENTO_SERVICOS ON TBL_NOTAS_FATURAMENTO.CD_LANCAMENTO = TBL_NOTAS_FATURAMENTO_SERVICOS.CD_LANCAMENTO")
+        ' Service items are first reduced to one row per seller and material classification, so a
+        ' note with several items yields one group per distinct pair of those values.
+        StrSQL.AppendLine("   JOIN (SELECT S.CD_LANCAMENTO, S.CD_VENDEDOR, MIN(S.CD_SERVICO) AS CD_SERVICO FROM TBL_NOTAS_FATURAMENTO_SERVICOS S JOIN TBL_MATERIAIS M ON S.CD_SERVICO = M.CD_MATERIAL GROUP BY S.CD_LANCAMENTO, S.CD_VENDEDOR, M.CD_CLASSIFICACAO) AS TBL_NOTAS_FATURAMENTO_SERVICOS ON TBL_NOTAS_FATURAMENTO.CD_LANCAMENTO = TBL_NOTAS_FATURAMENTO_SERVICOS.CD_LANCAMENTO")
         StrSQL.AppendLine("   JOIN TBL_MATERIAIS ON TBL_NOTAS_FATURAMENTO_SERVICOS.CD_SERVICO = TBL_MATERIAIS.CD_MATERIAL")
         StrSQL.AppendLine("   JOIN TBL_ENTIDADES ON TBL_NOTAS_FATURAMENTO.CD_CLIENTE = TBL_ENTIDADES.CD_ENTIDADE")
         StrSQL.AppendLine("   JOIN TBL_ENDERECO_CIDADES ON TBL_ENTIDADES.CD_CIDADE = TBL_ENDERECO_CIDADES.CD_CIDADE")
@@ -111,7 +110,6 @@ Partial Public Class frm_Rel_Faturamento
         StrSQL.AppendLine("            TBL_NOTAS_FATURAMENTO_PARCELAS.CD_CARTEIRA,")
         StrSQL.AppendLine("            TBL_NOTAS_FATURAMENTO.CD_FILIAL,")
         StrSQL.AppendLine("            TBL_NOTAS_FATURAMENTO.CD_CLIENTE,")
-        StrSQL.AppendLine("            TBL_NOTAS_FATURAMENTO_PARCELAS.VL_PARCELA,")
         StrSQL.AppendLine("            TBL_NOTAS_FATURAMENTO.CD_CARTEIRA,")
         StrSQL.AppendLine("            TBL_NOTAS_FATURAMENTO.CD_FORMA_PAGAMENTO,")
         StrSQL.AppendLine("            TBL_NOTAS_FATURAMENTO.CD_STATUS,")
