@@ -58,6 +58,7 @@ Partial Public Class frm_Rel_Faturamento
 
             'Declara Variaveis
             Dim Ds_Filtro As String = "(CD_CARGA > 0)"
+            Ds_Filtro_Relatorio = String.Empty
 
             'Adiciona Critérios de Pesquisa
             If Trim(txt_Entidade.Text) <> "" Then
@@ -84,17 +85,17 @@ Partial Public Class frm_Rel_Faturamento
             Ds_Filtro = Ds_Filtro & " AND (DT_EMISSAO_CARGA BETWEEN " &
                 "CONVERT(DATETIME, '" & Format$(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND " &
                 "CONVERT(DATETIME, '" & Format$(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
-            Ds_Filtro_Relatorio = "Data de Emissão Carga: " & txt_DtInicial.Text & " à " & txt_DtFinal.Text
+            Ds_Filtro_Relatorio = "Data de Emissão Carga: " & txt_DtInicial.Text & " à " & txt_DtFinal.Text & Ds_Filtro_Relatorio
             If Trim(txt_Rota.Text) <> "" Then
                 Ds_Filtro = Ds_Filtro & " AND (CD_ROTA = " & Replace(Valida_Codigos(txt_Rota.Text), ";", " OR CD_ROTA = ") & ")"
                 Ds_Filtro_Relatorio = Ds_Filtro_Relatorio & "' & Chr(13) & 'Rota: " & txt_Rota.Text & " - " & lbl_Rota.Text
             End If
             If Trim(txt_Funcionario.Text) <> "" Then
-                Ds_Filtro = Ds_Filtro & " AND (CD_RESPONSAVEL = " & Replace(Valida_Codigos(txt_Funcionario.Text), ";", " OR CD_RESPONSAVEL = ") & ")"
-                Ds_Filtro = Ds_Filtro & " AND (CD_AJUDANTE_UM = " & Replace(Valida_Codigos(txt_Funcionario.Text), ";", " OR CD_AJUDANTE_UM = ") & ")"
-                Ds_Filtro = Ds_Filtro & " AND (CD_AJUDANTE_DOIS = " & Replace(Valida_Codigos(txt_Funcionario.Text), ";", " OR CD_AJUDANTE_DOIS = ") & ")"
-                Ds_Filtro = Ds_Filtro & " AND (CD_AJUDANTE_TRES = " & Replace(Valida_Codigos(txt_Funcionario.Text), ";", " OR CD_AJUDANTE_TRES = ") & ")"
-                Ds_Filtro = Ds_Filtro & " AND (CD_CONFERENTE = " & Replace(Valida_Codigos(txt_Funcionario.Text), ";", " OR CD_CONFERENTE = ") & ")"
+                Ds_Filtro = Ds_Filtro & " AND ((CD_RESPONSAVEL = " & Replace(Valida_Codigos(txt_Funcionario.Text), ";", " OR CD_RESPONSAVEL = ") & ")"
+                Ds_Filtro = Ds_Filtro & " OR (CD_AJUDANTE_UM = " & Replace(Valida_Codigos(txt_Funcionario.Text), ";", " OR CD_AJUDANTE_UM = ") & ")"
+                Ds_Filtro = Ds_Filtro & " OR (CD_AJUDANTE_DOIS = " & Replace(Valida_Codigos(txt_Funcionario.Text), ";", " OR CD_AJUDANTE_DOIS = ") & ")"
+                Ds_Filtro = Ds_Filtro & " OR (CD_AJUDANTE_TRES = " & Replace(Valida_Codigos(txt_Funcionario.Text), ";", " OR CD_AJUDANTE_TRES = ") & ")"
+                Ds_Filtro = Ds_Filtro & " OR (CD_CONFERENTE = " & Replace(Valida_Codigos(txt_Funcionario.Text), ";", " OR CD_CONFERENTE = ") & "))"
                 Ds_Filtro_Relatorio = Ds_Filtro_Relatorio & "' & Chr(13) & 'Ajudantes/Funcionários: " & txt_Funcionario.Text & " - " & lbl_Funcionario.Text
             End If
             If Trim(txt_Veiculo.Text) <> "" Then
