@@ -127,8 +127,8 @@ Partial Public Class frm_Rel_Faturamento
                 Ds_Sql = String.Format("{0} AND (CD_GRUPO = {1})", Ds_Sql, Lista_Codigos(txt_Grupo.Text, "CD_GRUPO"))
                 Ds_SqlUnicaNF = String.Format("{0} AND (CD_GRUPO = {1})", Ds_SqlUnicaNF, Lista_Codigos(txt_Grupo.Text, "CD_GRUPO"))
 
-                Ds_Filtro_Relatorio = String.Format("{0}'{1}'Grupo Produto: {2} - {3}",
-                    Ds_Filtro_Relatorio, Chr(13), txt_Grupo.Text, lbl_Grupo.Text)
+                Ds_Filtro_Relatorio = String.Format("{0}' & Chr(13) & 'Grupo Produto: {1} - {2}",
+                    Ds_Filtro_Relatorio, txt_Grupo.Text, lbl_Grupo.Text)
             End If
 
             frm_Principal.st_Status.Text = "Aguarde... Limpando Tabelas Temporárias."
@@ -503,6 +503,9 @@ Partial Public Class frm_Rel_Faturamento
                         .MoveNext()
                     End While
                 End If
+
+                .Close()
+                Rst_Itens = Nothing
             End With
 
             Ds_Sql = String.Empty
