@@ -12,6 +12,8 @@ Partial Public Class frm_Rel_Faturamento
     Inherits System.Windows.Forms.Form
 
     Private Sub Comissoes_Recebimento(Optional ByVal X_Faturamento_Recebimento As Boolean = False)
+        Dim tRecord As ADODB.Recordset = Nothing
+        Dim tRecord_Devolucao As ADODB.Recordset = Nothing
         Try
 
             frm_Principal.st_Status.Text = "Aguarde... Definindo Filtros."
@@ -96,7 +98,6 @@ Partial Public Class frm_Rel_Faturamento
 
             Call Loading_Inicia(False)
 
-            Dim tRecord As ADODB.Recordset
             Dim StrSQL As String
             Dim txt_Filtro_Data As String
             Dim txt_Filtro As String
@@ -1255,14 +1256,14 @@ Partial Public Class frm_Rel_Faturamento
                                   "DT_EMISSAO, " &
                                   "NR_DOCUMENTO, " &
                                   "NR_DOCUMENTO, " &
-                                  "   ((VL_UNITARIO * NR_QUANTIDADE) - VL_DESCONTO_ITEM + ISNULL(VL_FCP_ST, 0) + VL_ICMS_SUBST), " &
+                                  "   ((ISNULL(VL_UNITARIO, 0) * ISNULL(NR_QUANTIDADE, 0)) - ISNULL(VL_DESCONTO_ITEM, 0) + ISNULL(VL_FCP_ST, 0) + ISNULL(VL_ICMS_SUBST, 0)), " &
                                   "    PR_COMISSAO_VENDEDOR, " &
                                   "0, " &
                                   "NR_DOCUMENTO, " &
                                   "1, " &
                                   "DT_BAIXA_CHEQUE, " &
                                   "VL_FRETE_FOB, " &
-                                  "(((VL_UNITARIO * NR_QUANTIDADE) - VL_DESCONTO_ITEM + ISNULL(VL_FCP_ST, 0) + VL_ICMS_SUBST) * PR_COMISSAO_VENDEDOR) / 100, " & x_Recebimento & " FROM DBO.SRE_REL_FATURAMENTO_COMISSAO_RECEBIMENTOS_LANCAMENTOS_DIARIOS WHERE (" & txt_Filtro_Data & ")")
+                                  "(((ISNULL(VL_UNITARIO, 0) * ISNULL(NR_QUANTIDADE, 0)) - ISNULL(VL_DESCONTO_ITEM, 0) + ISNULL(VL_FCP_ST, 0) + ISNULL(VL_ICMS_SUBST, 0)) * ISNULL(PR_COMISSAO_VENDEDOR, 0)) / 100, " & x_Recebimento & " FROM DBO.SRE_REL_FATURAMENTO_COMISSAO_RECEBIMENTOS_LANCAMENTOS_DIARIOS WHERE (" & txt_Filtro_Data & ")")
 
                 frm_Principal.st_Status.Text = "Aguarde... Gerando Comissões PDV."
                 Application.DoEvents()
@@ -2841,7 +2842,7 @@ Partial Public Class frm_Rel_Faturamento
             frm_Principal.st_Status.Text = "Aguarde... Gerando Devoluções - Compras."
             Application.DoEvents()
 
-            Dim tRecord_Devolucao As New ADODB.Recordset
+            tRecord_Devolucao = New ADODB.Recordset
             Dim Insert_Item_Devolucao As String = String.Empty
 
             Insert_Item = "CD_NOTA IN (SELECT CD_NOTA_EMITIDA_DEVOLUCAO FROM " &
@@ -2959,6 +2960,9 @@ Partial Public Class frm_Rel_Faturamento
 
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
+        Finally
+            Fechar_Recordset(tRecord)
+            Fechar_Recordset(tRecord_Devolucao)
         End Try
     End Sub
 
