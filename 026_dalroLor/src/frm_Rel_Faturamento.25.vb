@@ -618,7 +618,7 @@ Partial Public Class frm_Rel_Faturamento
 
                     Else
 
-                        lbl_Pedido.Text = .Fields("DS_MATERIAL").Value
+                        lbl_Pedido.Text = Convert.ToString(.Fields("DS_MATERIAL").Value)
 
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Pedido, "", ErrorIconAlignment.MiddleLeft)
 
