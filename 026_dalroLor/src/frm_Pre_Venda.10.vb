@@ -46,6 +46,8 @@ Partial Public Class frm_Pre_Venda
 
     End Function
     Private Function Gera_Nota_Venda_Servicos() As Boolean
+        Dim rst_Nota_Tmp As ADODB.Recordset = Nothing
+        Dim rst_Buscas As ADODB.Recordset = Nothing
         Try
             ' lbl_Cod.Text is concatenated unformatted into the header insert and the notes, so it
             ' must be numeric before anything is written.
@@ -118,8 +120,8 @@ Partial Public Class frm_Pre_Venda
             ' When the key is not numeric, no lines are written, yet Codigo_Pesquisado still
             ' receives it and True is returned.
             If IsNumeric(Codigo_Nota_Fiscal_New) Then
-                Dim rst_Nota_Tmp As New ADODB.Recordset
-                Dim rst_Buscas As New ADODB.Recordset
+                rst_Nota_Tmp = New ADODB.Recordset
+                rst_Buscas = New ADODB.Recordset
                 ' rst_Nota_Marcados and rst_Nota_Tmp are the same Recordset object, so both names
                 ' always read the same current row, and closing either one closes both.
                 Dim rst_Nota_Marcados As ADODB.Recordset = rst_Nota_Tmp
@@ -289,6 +291,9 @@ Partial Public Class frm_Pre_Venda
         Catch ex As Exception
             ' After an error the function returns its default value, False.
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            Fechar_Recordset(rst_Nota_Tmp)
+            Fechar_Recordset(rst_Buscas)
         End Try
     End Function
 
