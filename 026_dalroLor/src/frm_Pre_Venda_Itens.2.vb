@@ -144,7 +144,7 @@ Partial Public Class frm_Pre_Venda_Itens
             frm_Principal.st_Status.Text = "Aguarde... Buscando Totais dos Itens."
             Application.DoEvents()
             If dgv_Detalhamento.RowCount > 0 Then
-                VL_Total_Pedido = Sum_Campo_Tabela("VL_TOTAL", "TBL_PDV_PRE_VENDA_ITENS", "CD_PRE_VENDA = " & frm_Pre_Venda.lbl_Cod.Text)
+                VL_Total_Pedido = Sum_Campo_Tabela("VL_TOTAL", "TBL_PDV_PRE_VENDA_ITENS", "CD_PRE_VENDA = " & frm_Pre_Venda.lbl_Cod.Text & " AND CD_ID <> " & Val(lbl_ID.Text))
                 If Not IsNumeric(VL_Total_Pedido) Then VL_Total_Pedido = 0
                 VL_Total_Pedido = CDbl(VL_Total_Pedido) + CDbl(ed_VlTotal.Text)
             Else
