@@ -261,9 +261,8 @@ Partial Public Class frm_Pre_Venda_Itens
                 With TbPre_Venda_Total
                     If .State = 1 Then .Close()
 
-                    ' This counts every row of the pre-sale, cancelled ones included, while the
-                    ' grid lists only X_CANCELADO = 0. ISNULL makes a pre-sale with no items give
-                    ' 0 instead of NULL.
+                    ' This counts only the rows not cancelled, the ones the grid lists. ISNULL
+                    ' makes a pre-sale with no items give 0 instead of NULL.
                     vComando = "" +
                                "SELECT ISNULL(COUNT(*),0) " _
                                + "AS NR_QUANTIDADE, " +
@@ -272,7 +271,7 @@ Partial Public Class frm_Pre_Venda_Itens
                                "ISNULL(SUM(VL_DESCONTO), 0) AS VL_DESCONTO " +
                                "FROM DBO.TBL_PDV_PRE_VENDA_ITENS " _
                                + "WHERE (CD_PRE_VENDA = " +
-                               CStr(Val(ed_Pedido.Text)) + ")"
+                               CStr(Val(ed_Pedido.Text)) + ") AND ISNULL(X_CANCELADO, 0) = 0"
 
                     Abrir_RecordSet(
                         System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, TbPre_Venda_Total, vComando)
@@ -363,7 +362,7 @@ Partial Public Class frm_Pre_Venda_Itens
             'Inteiro
             If X_Unidade_Inteira = True Then
                 txt_NrQuantidade.Text = Format(CDbl(txt_NrQuantidade.Text), "#0")
-                If Me.ActiveControl.Name = txt_NrQuantidade.Name Then
+                If Me.ActiveControl IsNot Nothing AndAlso Me.ActiveControl.Name = txt_NrQuantidade.Name Then
                     ' Shift+End selects from the caret to the end while the quantity box has
                     ' focus.
                     SendKeys.Send("+{END}")
