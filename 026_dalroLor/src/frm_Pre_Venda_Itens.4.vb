@@ -387,7 +387,11 @@ Partial Public Class frm_Pre_Venda_Itens
                     ' barcode or label was typed. Every later lookup relies on that.
                     txt_Produto.Text = .Fields("CD_MATERIAL").Value
 
-                    If Get_Produto_Autorizado(ed_Fornecedor.Text, txt_Produto.Text, txt_Produto, Me) = False Then Exit Sub
+                    If Get_Produto_Autorizado(ed_Fornecedor.Text, txt_Produto.Text, txt_Produto, Me) = False Then
+                        TbLcto.Close()
+                        TbLcto = Nothing
+                        Exit Sub
+                    End If
 
                     If .Fields("X_LEMBRETE_VENDA_OBS").Value = True Then
                         If IsDBNull(.Fields("DS_OBS").Value) = False Then
@@ -435,6 +439,8 @@ Partial Public Class frm_Pre_Venda_Itens
                             Dim campo As String = If(ToDouble(txt_VlUnitario.Text, 0) <= 0, "Valor Unitário", "Quantidade")
                             lbl_Produto.Text = $"{campo} da Mercadoria/Serviço Inválido!"
                             MsgBox($"{campo.ToUpper} DA MERCADORIA/SERVIÇO INVÁLIDO!", 16, My.Application.Info.Title)
+                            TbLcto.Close()
+                            TbLcto = Nothing
                             Exit Sub
                         End If
                     End If
