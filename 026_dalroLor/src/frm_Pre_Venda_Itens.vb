@@ -290,7 +290,7 @@ Partial Public Class frm_Pre_Venda_Itens
             If IsNumeric(lbl_ID.Text) Then
                 ' DefaultButton2 makes "No" the default, so pressing Enter does not delete the
                 ' item.
-                If MsgBox("Confirma Exclusão do Item : " & lbl_Produto.Text & "?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = vbNo Then Exit Sub
+                If MsgBox("Confirma Exclusão do Item : " & lbl_Produto.Text & "?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = vbNo Then st_Status.Text = "Pronto." : Exit Sub
                 Loading_Inicia(False)
                 ' The order-level discount is zeroed in the database and on the open order form
                 ' before the item is deleted, so a discount sized for the old total is never kept
@@ -305,7 +305,7 @@ Partial Public Class frm_Pre_Venda_Itens
                 Atualiza_Item()
 
             Else
-                If MsgBox("Cancelar Cadastro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = vbNo Then Exit Sub
+                If MsgBox("Cancelar Cadastro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = vbNo Then st_Status.Text = "Pronto." : Exit Sub
             End If
 
             ' Totals are recalculated in both branches, after any delete.
