@@ -382,11 +382,11 @@ Partial Public Class frm_Pre_Venda
 #Region " Configuracoes do Usuário "
 
     Private Sub Carrega_Configuracoes_Usuario()
+        Dim Tb_Usuario As New ADODB.Recordset
         Try
             frm_Principal.st_Status.Text = "Aguarde... Carregando Configurações do Usuário."
             Application.DoEvents()
 
-            Dim Tb_Usuario As New ADODB.Recordset
             Dim sSql As String
 
             With Tb_Usuario
@@ -406,6 +406,7 @@ Partial Public Class frm_Pre_Venda
                 Tb_Usuario = Nothing
             End With
         Catch ex As Exception
+            Fechar_Recordset(Tb_Usuario)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
