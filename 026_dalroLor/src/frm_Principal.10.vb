@@ -322,7 +322,7 @@ Partial Class frm_Principal
             Try
                 Dim dsFinanceiro As New DataSet
                 dsFinanceiro = Get_Configuracoes_Financeiras()
-                If dsFinanceiro.Tables.Count > 0 And dsFinanceiro.Tables(0).Rows.Count > 0 Then
+                If dsFinanceiro.Tables.Count > 0 AndAlso dsFinanceiro.Tables(0).Rows.Count > 0 Then
                     X_Custos_Parcelas = CBool(dsFinanceiro.Tables(0).Rows(0)("X_DESDOBRAR_CUSTOS_PARCELAS").ToString())
                     Nr_Conta_CTB_Adiantamento = dsFinanceiro.Tables(0).Rows(0)("CD_CONTA_CTB_ADIANTAMENTO").ToString()
                     Nr_Conta_CTB_Adiantamento_Fornecedor = dsFinanceiro.Tables(0).Rows(0)("CD_CONTA_CTB_ADIANTAMENTO_FORNECEDOR").ToString()
