@@ -408,7 +408,7 @@ Partial Public Class frm_Principal
             ' Answering No leaves every window open and the login row untouched.
             If MsgBox("Confirma Realizar Logoff do Sistema?" & vbNewLine &
                       "TODAS AS JANELAS SERÃO FECHADAS, OS DADOS NÃO SALVOS SERÃO PERDIDOS!",
-                      CType(MsgBoxStyle.Critical + MsgBoxStyle.YesNo + MsgBoxStyle.Question, MsgBoxStyle),
+                      CType(MsgBoxStyle.Critical + MsgBoxStyle.YesNo, MsgBoxStyle),
                       My.Application.Info.Title) = MsgBoxResult.No Then
                 Exit Sub
             End If
