@@ -14,6 +14,8 @@ Partial Public Class frm_Receita_Realizar
     ''' </summary>
     Private Function Verifica_Periodo_Existente() As Boolean
 
+        Dim Tb_Aux As New ADODB.Recordset
+
         Try
 
             ' Without both cost center and management account no check is made and the save goes
@@ -22,7 +24,6 @@ Partial Public Class frm_Receita_Realizar
                 Return False
             End If
 
-            Dim Tb_Aux As New ADODB.Recordset
             Dim sSql As String = String.Empty
             Dim sSqlWhere As New System.Text.StringBuilder
             Dim retorno = False
@@ -56,12 +57,12 @@ Partial Public Class frm_Receita_Realizar
                         ' Skips the record currently loaded, so editing an entry does not match
                         ' against itself.
                         If Trim(txt_Codigo.Text) <> Trim(Tb_Aux.Fields("CD_ID").Value) Then
-                            ' An overlap is found when the typed start falls inside an existing
-                            ' [DT_INICIO, DT_FIM] or the typed end does, bounds included. Example:
-                            ' existing 01/03 to 31/03, typed 15/02 to 01/03 matches because the
-                            ' end equals the existing start.
-                            If (CDate(txt_DtInicio.Text).CompareTo(CDate(Tb_Aux.Fields("DT_FIM").Value)) <= 0 AndAlso CDate(txt_DtInicio.Text).CompareTo(CDate(Tb_Aux.Fields("DT_INICIO").Value)) >= 0) _
-                                       Or (CDate(txt_DtFim.Text).CompareTo(CDate(Tb_Aux.Fields("DT_INICIO").Value)) >= 0 AndAlso CDate(txt_DtFim.Text).CompareTo(CDate(Tb_Aux.Fields("DT_FIM").Value)) <= 0) Then
+                            ' An overlap is found when the typed start is not after the existing
+                            ' DT_FIM and the typed end is not before the existing DT_INICIO, bounds
+                            ' included. Example: existing 01/03 to 31/03, typed 15/02 to 01/03
+                            ' matches because the end equals the existing start.
+                            If CDate(txt_DtInicio.Text).CompareTo(CDate(Tb_Aux.Fields("DT_FIM").Value)) <= 0 _
+                                       AndAlso CDate(txt_DtFim.Text).CompareTo(CDate(Tb_Aux.Fields("DT_INICIO").Value)) >= 0 Then
 
                                 Dim msgBuilder = New StringBuilder()
 
@@ -97,6 +98,7 @@ Partial Public Class frm_Receita_Realizar
             Return retorno
 
         Catch ex As Exception
+            Fechar_Recordset(Tb_Aux)
             Call Trata_Erros($"{ex.Message}{vbNewLine}Natureza do Evento {System.Reflection.MethodBase.GetCurrentMethod().Name}", Name)
         End Try
 
@@ -206,6 +208,8 @@ Partial Public Class frm_Receita_Realizar
 
                 If Not String.IsNullOrEmpty(txtContaGerencial.Text) Then
                     .Fields("CD_CONTA_GERENCIAL").Value = txtContaGerencial.Text
+                Else
+                    .Fields("CD_CONTA_GERENCIAL").Value = DBNull.Value
                 End If
 
                 ' An empty cost center is stored as 0, not NULL.
