@@ -293,12 +293,12 @@ Partial Public Class frm_Custos_Orcados
                         ' Skips the record that is on screen, so an edited entry is never counted
                         ' as overlapping itself.
                         If Trim(txt_Codigo.Text) <> Trim(rst.Fields("CD_ID").Value) Then
-                            ' Overlap means the new start or the new end falls inside a stored
-                            ' range, with both ends inclusive. For example, a stored range of
-                            ' 01/01 to 31/01 and a new range of 15/01 to 15/02 match because 15/01
-                            ' is inside the stored range.
-                            If (CDate(txt_DtInicio.Text) <= CDate(rst.Fields("DT_FIM").Value) AndAlso CDate(txt_DtInicio.Text) >= CDate(rst.Fields("DT_INICIO").Value)) Or
-                        (CDate(txt_DtFim.Text) >= CDate(rst.Fields("DT_INICIO").Value) AndAlso CDate(txt_DtFim.Text) <= CDate(rst.Fields("DT_FIM").Value)) Then
+                            ' Overlap means the new start is not after the stored end and the new
+                            ' end is not before the stored start, with both ends inclusive. For
+                            ' example, a stored range of 01/01 to 31/01 and a new range of 15/01 to
+                            ' 15/02 match, and so does a new range of 15/12 to 15/02 around it.
+                            If CDate(txt_DtInicio.Text) <= CDate(rst.Fields("DT_FIM").Value) AndAlso
+                        CDate(txt_DtFim.Text) >= CDate(rst.Fields("DT_INICIO").Value) Then
                                 ' The id is returned whether the user answers Yes or No, so Gravar
                                 ' skips the insert either way.
                                 result = CInt(rst.Fields("CD_ID").Value)
