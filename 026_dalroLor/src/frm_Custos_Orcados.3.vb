@@ -75,10 +75,12 @@ Partial Public Class frm_Custos_Orcados
                         .Fields("CD_EMPRESA").Value = txt_Empresa.Text
                         .Fields("CD_FILIAL").Value = txt_Filial.Text
 
-                        ' An empty account is not written, so an edit keeps whatever value is
-                        ' stored.
+                        ' An empty account is stored as NULL, so clearing it on an edit removes
+                        ' the stored one.
                         If Not String.IsNullOrEmpty(txtContaGerencial.Text) Then
                             .Fields("CD_CONTA_GERENCIAL").Value = txtContaGerencial.Text
+                        Else
+                            .Fields("CD_CONTA_GERENCIAL").Value = DBNull.Value
                         End If
 
                         If Not String.IsNullOrEmpty(txt_Centro_Custo.Text) Then
