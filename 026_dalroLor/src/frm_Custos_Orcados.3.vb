@@ -254,6 +254,8 @@ Partial Public Class frm_Custos_Orcados
     ''' </summary>
     Private Function VerificaLancamentoExistenteNoPeriodo() As Integer
 
+        Dim rst As New ADODB.Recordset
+
         Try
             ' The check runs only when both Conta Gerencial and Centro de Custo are filled in. If
             ' either is empty, 0 is returned and the save goes ahead without looking for overlaps.
@@ -266,7 +268,6 @@ Partial Public Class frm_Custos_Orcados
                 Return 0
             End If
 
-            Dim rst As New ADODB.Recordset
             Dim selecao As String = String.Empty
             Dim where As New StringBuilder
             Dim result As Integer = 0
@@ -333,6 +334,7 @@ Partial Public Class frm_Custos_Orcados
             End With
             Return result
         Catch ex As Exception
+            Fechar_Recordset(rst)
             Call Trata_Erros(ex.Message & vbNewLine &
                          "Natureza do Evento " & System.Reflection.MethodInfo.GetCurrentMethod().Name,
                          Me.Name, Nothing)
