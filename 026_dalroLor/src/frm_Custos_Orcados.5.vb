@@ -235,7 +235,7 @@ Partial Public Class frm_Custos_Orcados
 
     Private Sub txt_VlOrcado_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_VlOrcado.KeyPress
 
-        If IsNumeric(txt_VlOrcado.Text) = False Then
+        If txt_VlOrcado.Text <> "" AndAlso IsNumeric(txt_VlOrcado.Text) = False Then
             e.Handled = True
         End If
 
