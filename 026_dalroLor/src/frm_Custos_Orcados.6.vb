@@ -151,6 +151,7 @@ Partial Class frm_Custos_Orcados
                     ' Leaves before any insert or total, so this user's TMP_CUSTOS rows stay empty
                     ' after the delete above.
                     MsgBox("Filial Configurada para não Usar Desdobramento de Custos!" & vbCrLf & "Relatório não poderá ser Gerado.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                    Loading_Fim(False)
                     Exit Sub
 
                 ' Every INSERT lists its target columns and the SELECT must keep the same order.
