@@ -108,6 +108,8 @@ Partial Public Class frm_Custos_Orcados
                         txt_Colaborador.Text = .Fields("CD_ENTIDADE").Value
                         lbl_Colaborador.Text = .Fields("DS_ENTIDADE").Value
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Colaborador, "", ErrorIconAlignment.MiddleLeft)
+                        .Close()
+                        frm_Principal.st_Status.Text = "Pronto."
                         Return True
                     Else
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Colaborador, "Nenhum Colaborador Localizado!", ErrorIconAlignment.MiddleLeft)
@@ -116,6 +118,8 @@ Partial Public Class frm_Custos_Orcados
                             txt_Colaborador.Text = String.Empty
                             lbl_Colaborador.Text = String.Empty
                             txt_Colaborador.Focus()
+                            .Close()
+                            frm_Principal.st_Status.Text = "Pronto."
                             Return False
                         End If
                     End If
