@@ -80,10 +80,13 @@ Partial Public Class frm_Receituarios
 
                             End If
 
+                            txtModalidade.Text = ""
                             ChamarFormularioModalidadeAplicacao()
 
                             If rd_Cultura.RecordCount > 0 AndAlso Not IsDBNull(rd_Cultura.Fields("DS_MIP_MEP").Value) Then
                                 txt_mip_mep.Text = rd_Cultura.Fields("DS_MIP_MEP").Value.trim
+                            Else
+                                txt_mip_mep.Text = ""
                             End If
 
                             modalidadeAplicacao = If(txtModalidade.Text = "", "null", txtModalidade.Text)
