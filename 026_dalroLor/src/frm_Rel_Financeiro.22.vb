@@ -985,7 +985,7 @@ Partial Public Class frm_Rel_Financeiro
             ' Each CHAR(2) pads a single digit with a space. Parcel 1 of 3 appends " PARC. 1 /3 ".
             ' A parcel number or count of three digits does not fit in CHAR(2).
             CnBanco.Execute("UPDATE DBO.TMP_FINANCEIRO_EXTRATO_CONTA_CORRENTE SET DS_HISTORICO = DS_HISTORICO + ' PARC. ' + CONVERT(CHAR(2), NR_PARCELA) + '/' + CONVERT(CHAR(2), NR_PARCELAS)  WHERE (CD_USUARIO = " & CStr(Codigo_Usuario) & ") AND (CD_HISTORICO IS NOT NULL) AND (NR_DOCUMENTO IS NOT NULL) AND ((SELECT X_PARCELA      FROM DBO.TBL_CONTABIL_HISTORICO WHERE (CD_HISTORICO = DBO.TMP_FINANCEIRO_EXTRATO_CONTA_CORRENTE.CD_HISTORICO)) = 1)")
-            CnBanco.Execute("UPDATE DBO.TMP_FINANCEIRO_EXTRATO_CONTA_CORRENTE SET DS_HISTORICO = DS_HISTORICO + ' ' + DS_ENTIDADE                                                               WHERE (CD_USUARIO = " & CStr(Codigo_Usuario) & ") AND (CD_HISTORICO IS NOT NULL)                                AND ((SELECT X_ENTIDADE     FROM DBO.TBL_CONTABIL_HISTORICO WHERE (CD_HISTORICO = DBO.TMP_FINANCEIRO_EXTRATO_CONTA_CORRENTE.CD_HISTORICO)) = 1)")
+            CnBanco.Execute("UPDATE DBO.TMP_FINANCEIRO_EXTRATO_CONTA_CORRENTE SET DS_HISTORICO = DS_HISTORICO + ' ' + DS_ENTIDADE                                                               WHERE (CD_USUARIO = " & CStr(Codigo_Usuario) & ") AND (CD_HISTORICO IS NOT NULL) AND (DS_ENTIDADE IS NOT NULL)  AND ((SELECT X_ENTIDADE     FROM DBO.TBL_CONTABIL_HISTORICO WHERE (CD_HISTORICO = DBO.TMP_FINANCEIRO_EXTRATO_CONTA_CORRENTE.CD_HISTORICO)) = 1)")
 
             ' The report runs after every description step, so it prints the composed histories.
             Call Relatorio()
