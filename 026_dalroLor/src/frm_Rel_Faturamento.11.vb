@@ -95,8 +95,8 @@ Partial Public Class frm_Rel_Faturamento
                         ' Index 0 is January through index 11 for December, so the list must hold
                         ' at least twelve items or GetItemChecked throws
                         ' ArgumentOutOfRangeException. The block is entered only when some item is
-                        ' selected. Inside it, the checked state of each index decides the filter.
-                        If clb_Periodo.SelectedItems.Count > 0 Then
+                        ' checked. Inside it, the checked state of each index decides the filter.
+                        If clb_Periodo.CheckedItems.Count > 0 Then
 
                             If clb_Periodo.GetItemChecked(0) Then
                                 ' st_Periodo is read by position. Characters 1 to 10 hold the
@@ -156,7 +156,7 @@ Partial Public Class frm_Rel_Faturamento
 
                         End If
 
-                        If clb_Periodo_Reajuste.SelectedItems.Count > 0 Then
+                        If clb_Periodo_Reajuste.CheckedItems.Count > 0 Then
 
                             If clb_Periodo_Reajuste.GetItemChecked(0) Then
                                 ' The reajuste month number is the checked index plus one, so
@@ -584,7 +584,7 @@ Partial Public Class frm_Rel_Faturamento
 
                     ' This is the same OR group as in the Entidade and Valores layouts.
                     ' Filtro_Cabecalho is still empty here because only one Case runs per call.
-                    If clb_Periodo_Reajuste.SelectedItems.Count > 0 Then
+                    If clb_Periodo_Reajuste.CheckedItems.Count > 0 Then
 
                         If clb_Periodo_Reajuste.GetItemChecked(0) Then
                             Filtro_Cabecalho = Filtro_Cabecalho & " OR (NR_MES_REAJUSTE = 1)"
@@ -735,7 +735,7 @@ Partial Public Class frm_Rel_Faturamento
                         End Select
 
                         ' Checked months combine with AND, as in the Entidade and Valores layouts.
-                        If clb_Periodo.SelectedItems.Count > 0 Then
+                        If clb_Periodo.CheckedItems.Count > 0 Then
 
                             If clb_Periodo.GetItemChecked(0) Then
                                 Filtro &= " AND (X_PERIODO_JANEIRO = 1)"
@@ -984,7 +984,7 @@ Partial Public Class frm_Rel_Faturamento
                         End Select
 
                         ' Period months restrict only the fixed rows in this mode.
-                        If clb_Periodo.SelectedItems.Count > 0 Then
+                        If clb_Periodo.CheckedItems.Count > 0 Then
 
                             If clb_Periodo.GetItemChecked(0) Then
                                 Filtro &= " AND (X_PERIODO_JANEIRO = 1)"
