@@ -108,7 +108,7 @@ Partial Public Class frm_Rel_Faturamento
                                 End If
                             End If
 
-                            If clb_Periodo_Reajuste.SelectedItems.Count > 0 Then
+                            If clb_Periodo_Reajuste.CheckedItems.Count > 0 Then
                                 If clb_Periodo_Reajuste.GetItemChecked(0) Then
                                     Ds_Mes_Reajuste =
                                         Ds_Mes_Reajuste & " OR (NR_MES_REAJUSTE = 1)"
