@@ -361,7 +361,7 @@ Partial Public Class frm_Rel_Faturamento
                     If Trim(txt_Entidade.Text) <> "" Then
                         Filtro = Filtro & " AND (" & Filtro_Codigos("CD_ENTIDADE", txt_Entidade.Text) & ")"
                         Filtro_Transacao = Filtro_Transacao & " AND (" & Filtro_Codigos("CD_ENTIDADE", txt_Entidade.Text) & ")"
-                        Ds_Filtro_Relatorio = Ds_Filtro_Relatorio & "' & Chr(13) & 'Entidade: " & txt_Entidade.Text & " - " & lbl_Entidade.Text
+                        Ds_Filtro_Relatorio = Ds_Filtro_Relatorio & "' & Chr(13) & 'Entidade: " & txt_Entidade.Text & " - " & Replace(lbl_Entidade.Text, "'", "''")
                     End If
 
                     If Trim(txt_Grupo_Entidade.Text) <> "" Then
