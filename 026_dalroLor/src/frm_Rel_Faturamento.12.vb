@@ -275,7 +275,7 @@ Partial Public Class frm_Rel_Faturamento
                         If Trim(txt_Entidade.Text) <> "" Then
                             Ds_Filtro_Contrato_Geral = Ds_Filtro_Contrato_Geral & " AND (CD_ENTIDADE = " & Lista_Codigos(txt_Entidade.Text, "CD_ENTIDADE") & ")"
                             Ds_Filtro_Contrato = Ds_Filtro_Contrato + " AND (CD_ENTIDADE = " & Lista_Codigos(txt_Entidade.Text, "CD_ENTIDADE") & ")"
-                            Ds_Filtro_Relatorio = Ds_Filtro_Relatorio & "' & Chr(13) & 'Entidade: " & txt_Entidade.Text & " - " & lbl_Entidade.Text
+                            Ds_Filtro_Relatorio = Ds_Filtro_Relatorio & "' & Chr(13) & 'Entidade: " & txt_Entidade.Text & " - " & Replace(lbl_Entidade.Text, "'", "''")
                         End If
 
                         If Trim(txt_Grupo_Entidade.Text) <> "" Then
