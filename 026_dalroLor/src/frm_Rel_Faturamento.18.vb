@@ -92,7 +92,7 @@ Partial Public Class frm_Rel_Faturamento
             End If
 
             If Trim(txt_Entidade.Text) <> "" Then
-                Variaveis.Ds_Filtro_Relatorio = Variaveis.Ds_Filtro_Relatorio & "' & Chr(13) & 'Entidade: " & txt_Entidade.Text & " - " & lbl_Entidade.Text
+                Variaveis.Ds_Filtro_Relatorio = Variaveis.Ds_Filtro_Relatorio & "' & Chr(13) & 'Entidade: " & txt_Entidade.Text & " - " & Replace(lbl_Entidade.Text, "'", "''")
                 Ds_Filtro_NFV = Ds_Filtro_NFV & " AND " & Filtro_Codigos("CD_CLIENTE", txt_Entidade.Text)
                 ' Other notes keep the entity in CD_ENTIDADE, while sales and service notes keep
                 ' it in CD_CLIENTE. The inserts below copy both into TMP_FATURAMENTO.CD_CLIENTE.
