@@ -69,7 +69,7 @@ Partial Public Class frm_Rel_Faturamento
             If Trim(txt_Entidade.Text) <> "" Then
                 Ds_Sql &= " AND (CD_CLIENTE = " & Lista_Codigos(txt_Entidade.Text, "CD_CLIENTE") & ")"
                 Ds_SqlUnicaNF &= " AND (CD_CLIENTE = " & Lista_Codigos(txt_Entidade.Text, "CD_CLIENTE") & ")"
-                Ds_Filtro_Relatorio &= "' & Chr(13) & 'Entidade: " & txt_Entidade.Text & " - " & lbl_Entidade.Text
+                Ds_Filtro_Relatorio &= "' & Chr(13) & 'Entidade: " & txt_Entidade.Text & " - " & Replace(lbl_Entidade.Text, "'", "''")
             End If
 
             If Trim(txt_Vendedor.Text) <> "" Then
