@@ -212,7 +212,7 @@ Partial Public Class frm_Rel_Faturamento
             If Trim(txt_Entidade.Text) <> "" Then
                 txt_Filtro_Data = txt_Filtro_Data & " AND (CD_CLIENTE = " & Replace(txt_Entidade.Text, ";", " OR CD_CLIENTE = ") & ")"
                 txt_Filtro = txt_Filtro & " AND (CD_CLIENTE = " & Replace(txt_Entidade.Text, ";", " OR CD_CLIENTE = ") & ")"
-                Ds_Filtro_Relatorio = Ds_Filtro_Relatorio & "' & Chr(13) & '" & "Entidade: " & txt_Entidade.Text & " - " & lbl_Entidade.Text
+                Ds_Filtro_Relatorio = Ds_Filtro_Relatorio & "' & Chr(13) & '" & "Entidade: " & txt_Entidade.Text & " - " & Replace(lbl_Entidade.Text, "'", "''")
 
                 _Filtro &= String.Format(" AND CD_CLIENTE IN ({0})", Replace(txt_Entidade.Text, ";", ","))
             End If
