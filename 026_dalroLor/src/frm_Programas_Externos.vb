@@ -213,7 +213,7 @@ Public Class frm_Programas_Externos
             frm_Principal.st_Status.Text = "Aguarde... Validando Campos Obrigatórios."
             If Trim(txt_Formulario.Text) = "" Then Call Provider_Erro(frm_Principal.ErrorProvider, txt_Formulario, "Nome da Tela é Obrigatório.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
             If Trim(txt_NomeForm.Text) = "" Then Call Provider_Erro(frm_Principal.ErrorProvider, txt_NomeForm, "Nome Form é Obrigatório.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
-            If Trim(txt_Formulario_Adicional.Text) = "" Then Call Provider_Erro(frm_Principal.ErrorProvider, txt_Formulario_Adicional, "Programa Externo é Obrigatório.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
+            If Trim(txt_Formulario_Adicional.Text) = "" Then Call Provider_Erro(frm_Principal.ErrorProvider, txt_Formulario_Adicional, "Programa Externo é Obrigatório.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft) Else Call Provider_Erro(frm_Principal.ErrorProvider, txt_Formulario_Adicional, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
             '--------------------------------------------
             If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) Then
                 ' Any error still set on the provider blocks the save, including errors set
