@@ -529,9 +529,9 @@ Public Class frm_Recalcula_Lancamentos_Financeiros
         ' ********************************************************************************
         ' Rotina para Recalcular o Saldo do Limite de Credito para as Contas a Receber Proveniente do PDV.
         ' ********************************************************************************
+        Dim Consulta As New ADODB.Recordset
         Try
             Dim Sql As String
-            Dim Consulta As New ADODB.Recordset
 
             ' Montando o Filtro de Pesquisa
             frm_Principal.st_Status.Text = "Aguarde... Montando Filtros Contas a Receber PDV."
@@ -599,6 +599,7 @@ Public Class frm_Recalcula_Lancamentos_Financeiros
 
             ' Fim do Recalculo dos Lançamentos contabeis.
         Catch eErro As Exception
+            Fechar_Recordset(Consulta)
             Trata_Erros(eErro.Message & vbNewLine & "Natureza do Evento: " & _
                         System.Reflection.MethodBase.GetCurrentMethod.Name, _
                         Me.Name)
@@ -609,9 +610,9 @@ Public Class frm_Recalcula_Lancamentos_Financeiros
         ' ********************************************************************************
         ' Rotina para Recalcular o Saldo do Limite de Credito para as Contas a Receber.
         ' ********************************************************************************
+        Dim Consulta As New ADODB.Recordset
         Try
             Dim Sql As String
-            Dim Consulta As New ADODB.Recordset
 
             ' Montando o Filtro de Pesquisa
             frm_Principal.st_Status.Text = "Aguarde... Montando Filtros Contas a Receber."
@@ -683,6 +684,7 @@ Public Class frm_Recalcula_Lancamentos_Financeiros
 
             ' Fim do Recalculo dos Lançamentos contabeis.
         Catch eErro As Exception
+            Fechar_Recordset(Consulta)
             Trata_Erros(eErro.Message & vbNewLine & "Natureza do Evento: " & _
                         System.Reflection.MethodBase.GetCurrentMethod.Name, _
                         Me.Name)
@@ -693,9 +695,9 @@ Public Class frm_Recalcula_Lancamentos_Financeiros
         ' ********************************************************************************
         ' Rotina para Recalcular o Saldo do Limite de Credito para as Baixas de Contas a Receber.
         ' ********************************************************************************
+        Dim Consulta As New ADODB.Recordset
         Try
             Dim Sql As String
-            Dim Consulta As New ADODB.Recordset
 
             ' Montando o Filtro de Pesquisa
             frm_Principal.st_Status.Text = "Aguarde... Montando Filtros - Baixas Contas a Receber."
@@ -765,6 +767,7 @@ Public Class frm_Recalcula_Lancamentos_Financeiros
 
             ' Fim do Recalculo dos Lançamentos contabeis.
         Catch eErro As Exception
+            Fechar_Recordset(Consulta)
             Trata_Erros(eErro.Message & vbNewLine & "Natureza do Evento: " & _
                         System.Reflection.MethodBase.GetCurrentMethod.Name, _
                         Me.Name)
@@ -775,9 +778,9 @@ Public Class frm_Recalcula_Lancamentos_Financeiros
         ' ********************************************************************************
         ' Rotina para Recalcular o Saldo do Limite de Credito para os Cheques Recebidos.
         ' ********************************************************************************
+        Dim Consulta As New ADODB.Recordset
         Try
             Dim Sql As String
-            Dim Consulta As New ADODB.Recordset
 
             ' Montando o Filtro de Pesquisa
             frm_Principal.st_Status.Text = "Aguarde... Montando Filtros Contas a Receber."
@@ -845,6 +848,7 @@ Public Class frm_Recalcula_Lancamentos_Financeiros
 
             ' Fim do Recalculo dos Lançamentos contabeis.
         Catch eErro As Exception
+            Fechar_Recordset(Consulta)
             Trata_Erros(eErro.Message & vbNewLine & "Natureza do Evento: " & _
                         System.Reflection.MethodBase.GetCurrentMethod.Name, _
                         Me.Name)
