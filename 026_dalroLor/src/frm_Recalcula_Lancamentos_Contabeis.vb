@@ -1150,9 +1150,9 @@ Public Class frm_Recalcula_Lancamentos_Contabeis
                     .CursorLocation = CursorLocationEnum.adUseClient
                 End With
 
-                ' The branch is looked up under Codigo_Empresa, not under the code typed in
-                ' txt_Empresa.
-                SQL_String = "SELECT DS_FILIAL FROM DBO.TBL_EMPRESAS_FILIAIS WHERE CD_FILIAL = " & txt_Filial.Text & " AND CD_EMPRESA = " & Codigo_Empresa
+                ' The branch is looked up under the company typed in txt_Empresa when it is a
+                ' single code, and under Codigo_Empresa otherwise.
+                SQL_String = "SELECT DS_FILIAL FROM DBO.TBL_EMPRESAS_FILIAIS WHERE CD_FILIAL = " & txt_Filial.Text & " AND CD_EMPRESA = " & If(IsNumeric(txt_Empresa.Text), txt_Empresa.Text, CStr(Codigo_Empresa))
                 Tb_Filial.Open(SQL_String, , CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockReadOnly)
                 SQL_String = String.Empty
 
