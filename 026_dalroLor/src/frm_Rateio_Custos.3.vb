@@ -423,9 +423,9 @@ Partial Public Class frm_Rateio_Custos
 					.ActiveConnection = CnBanco
 					.CursorLocation = ADODB.CursorLocationEnum.adUseClientBatch
 
-					' The branch is looked up under Codigo_Empresa, not under the code typed in
-					' txt_Empresa.
-					strSelect__ = "SELECT DS_FILIAL FROM DBO.TBL_EMPRESAS_FILIAIS WHERE CD_FILIAL = " & txt_Filial.Text & " AND CD_EMPRESA = " & Codigo_Empresa
+					' The branch is looked up under the company typed in txt_Empresa, or under
+					' Codigo_Empresa when none is typed.
+					strSelect__ = "SELECT DS_FILIAL FROM DBO.TBL_EMPRESAS_FILIAIS WHERE CD_FILIAL = " & txt_Filial.Text & " AND CD_EMPRESA = " & If(IsNumeric(txt_Empresa.Text), txt_Empresa.Text, CStr(Codigo_Empresa))
 					Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, rec_Consulta__, strSelect__)
 					strSelect__ = ""
 
