@@ -217,7 +217,7 @@ Partial Public Class frm_Pre_Venda_Simplificado
                 ' A non-numeric sum result is treated as nothing reserved.
                 If Not IsNumeric(QuantidadeEstoquePreVendas) Then QuantidadeEstoquePreVendas = "0"
 
-                If CDbl(rsEstoquePreVendas) + CDbl(QuantidadeEstoquePreVendas) > CDbl(rsEstoque.Tables(0).Rows(0)("NR_ESTOQUE").ToString()) Then
+                If rsEstoque.Tables.Count > 0 AndAlso rsEstoque.Tables(0).Rows.Count > 0 AndAlso CDbl(rsEstoquePreVendas) + CDbl(QuantidadeEstoquePreVendas) > CDbl(rsEstoque.Tables(0).Rows(0)("NR_ESTOQUE").ToString()) Then
 
                     MsgBox("Estoque não Disponível para a Quantidade Solicitada!" & vbNewLine &
                              "Quantidade Estoque: " & Format(CDbl(rsEstoque.Tables(0).Rows(0)("NR_ESTOQUE").ToString()), "Standard") & vbNewLine &
