@@ -42,6 +42,7 @@ Partial Public Class frm_Pre_Venda_Simplificado
         Dim Pre_Venda As String
         Dim Sql_Where As String
         Dim Msg_Erro As String
+        Dim tblTemp As ADODB.Recordset = Nothing
         Try
             If Not IsNumeric(lbl_Cod.Text) Then
                 Return False
@@ -134,7 +135,7 @@ Partial Public Class frm_Pre_Venda_Simplificado
 
                 If IsNumeric(Codigo) Then
 
-                    Dim tblTemp = New ADODB.Recordset
+                    tblTemp = New ADODB.Recordset
                     Dim tblTemp_OLD = New ADODB.Recordset
                     tblTemp_OLD.ActiveConnection = CnBanco
                     tblTemp_OLD.CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -316,6 +317,7 @@ Partial Public Class frm_Pre_Venda_Simplificado
             End If
 
         Catch ex As Exception
+            Fechar_Recordset(tblTemp)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodInfo.GetCurrentMethod.Name, Name, Nothing)
         End Try
     End Function
