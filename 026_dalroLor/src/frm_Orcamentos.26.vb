@@ -48,7 +48,7 @@ Partial Public Class frm_Orcamentos
                         ' tab, then "Lançamento Nr.: Y" and a line break.
                         If IsNumeric(.Fields("NR_DOCUMENTO").Value) = True And String.IsNullOrEmpty(Lancamentos) Then
                             Lancamentos = "Nota Fiscal de Venda Nr.: " & .Fields("NR_DOCUMENTO").Value & vbTab
-                        Else
+                        ElseIf IsNumeric(.Fields("NR_DOCUMENTO").Value) Then
                             Lancamentos &= "Nota Fiscal de Venda Nr.: " & .Fields("NR_DOCUMENTO").Value & vbTab
                         End If
                         If Trim(Lancamentos) <> "" Then
