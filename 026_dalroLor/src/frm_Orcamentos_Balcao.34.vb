@@ -34,7 +34,7 @@ Partial Public Class frm_Orcamentos_Balcao
                         ' CRLF, giving one line per invoice.
                         If IsNumeric(.Fields("NR_DOCUMENTO").Value) And String.IsNullOrEmpty(Qt_Orc) Then
                             Qt_Orc = "Nota Fiscal de Venda Nr.: " & .Fields("NR_DOCUMENTO").Value & Chr(9)
-                        Else
+                        ElseIf IsNumeric(.Fields("NR_DOCUMENTO").Value) Then
                             Qt_Orc = Qt_Orc & "Nota Fiscal de Venda Nr.: " & .Fields("NR_DOCUMENTO").Value & Chr(9)
                         End If
                         If Trim(Qt_Orc) <> "" Then
