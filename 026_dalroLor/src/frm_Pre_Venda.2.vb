@@ -1,7 +1,7 @@
 Partial Public Class frm_Pre_Venda
     Inherits System.Windows.Forms.Form
 
-    Dim TbNFEntrada As ADODB.Recordset
+    Dim TbNFEntrada As New ADODB.Recordset
     Dim Vl_Desconto_Itens As String
     Dim Cd_FrPagamento_Padrao As String
     Dim Ds_FrPagamento_Padrao As String

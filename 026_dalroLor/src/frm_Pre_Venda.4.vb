@@ -5,7 +5,7 @@ Partial Public Class frm_Pre_Venda
 
 #Region "Declarações"
 
-    Private TbNFEntrada_Total As ADODB.Recordset
+    Private TbNFEntrada_Total As New ADODB.Recordset
     Private Cd_Transportador_Redespacho As String
     Private Cd_Almoxarifado As String
     Private Pr_Maximo_Desconto_Usuario As String

@@ -12,7 +12,7 @@ Partial Public Class frm_Pre_Venda_Itens
         Return Strings.Format(Expression, Style)
     End Function
 
-    Private TbPre_VendaItens As Recordset
+    Private TbPre_VendaItens As New Recordset
     Private TbPre_Venda_Total As New Recordset
     Private TbPermissoes As New Recordset
     ' Screen snapshots before and after an edit, compared for the change log.
