@@ -86,7 +86,7 @@ Partial Public Class frm_Pre_Venda
                         Do Until .EOF = True
                             If IsNumeric(!NR_DOCUMENTO) = True And String.IsNullOrEmpty(Aux) Then
                                 Aux = "Nota Fiscal de Venda Nr.: " & !NR_DOCUMENTO & vbTab
-                            Else
+                            ElseIf IsNumeric(!NR_DOCUMENTO) = True Then
                                 Aux = Aux & "Nota Fiscal de Venda Nr.: " & !NR_DOCUMENTO & vbTab
                             End If
                             If Trim(Aux) <> "" Then
