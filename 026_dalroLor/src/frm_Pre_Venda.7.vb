@@ -132,10 +132,10 @@ Partial Public Class frm_Pre_Venda
                         & "WHERE CD_STATUS = " & Numero_Sql(ed_Status.Text)
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst, ssql)
                     ssql = String.Empty
-                    ' A missing status shows an error but does not cancel validation, so focus can
-                    ' still leave the field.
                     If .RecordCount = 0 Then
+                        lbl_Status.Text = ""
                         Provider_Erro(frm_Principal.ErrorProvider, ed_Status, "Nenhum Status com este Código", ErrorIconAlignment.MiddleLeft)
+                        e.Cancel = True
                     Else
                         lbl_Status.Text = .Fields("DS_STATUS").Value
                         Provider_Erro(frm_Principal.ErrorProvider, ed_Status, "", ErrorIconAlignment.MiddleLeft)
