@@ -238,7 +238,7 @@ Partial Public Class frm_Pre_Venda_Itens
             ' enables or disables the lot field per product.
             txtLote.Enabled = ObterConfiguracaoGerenciamentoLotesEmpresa()
 
-            validarEstoqueOutrasPreVenda = retornarValorConsulta(Of Boolean)($"SELECT X_VALIDA_ESTOQUE_OUTRAS_PREVENDA FROM TBL_CONFIGURACOES_PDV_PRE_VENDA WHERE CD_FILIAL = {Variaveis.Codigo_Filial}", False, False)
+            validarEstoqueOutrasPreVenda = retornarValorConsulta(Of Boolean)($"SELECT X_VALIDA_ESTOQUE_OUTRAS_PREVENDA FROM TBL_CONFIGURACOES_PDV_PRE_VENDA WHERE CD_EMPRESA = {Variaveis.Codigo_Empresa} AND CD_FILIAL = {Variaveis.Codigo_Filial}", False, False)
         Catch Ex As Exception
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
