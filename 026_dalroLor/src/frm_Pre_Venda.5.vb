@@ -130,9 +130,8 @@ Partial Public Class frm_Pre_Venda
 
     Private Function Verifica_Itens() As Boolean
         Try
-            ' The text is converted implicitly. A total of zero or less counts as "no items". If
-            ' the text cannot be converted, the error is handled and the result is False.
-            If ed_VlTotalNF.Text <= 0 Then
+            ' An empty or non-numeric total, or a total of zero or less, counts as "no items".
+            If Not IsNumeric(ed_VlTotalNF.Text) OrElse ed_VlTotalNF.Text <= 0 Then
                 Verifica_Itens = True
             Else
                 Verifica_Itens = False
