@@ -170,9 +170,10 @@ Partial Public Class frm_Rel_Faturamento
                 ' then closes that literal and opens another OR comparison, so "SP;RJ" gives
                 ' (CD_ESTADO_ENTIDADE = 'SP' OR CD_ESTADO_ENTIDADE = 'RJ'). Each part is
                 ' trimmed of surrounding spaces.
-                Ds_Filtro_NFV = Ds_Filtro_NFV & " AND (CD_ESTADO_ENTIDADE = '" & String.Join("' OR CD_ESTADO_ENTIDADE = '", Array.ConvertAll(Replace(txt_UF.Text, "'", "''").Split(";"c), Function(Ds_Parte As String) Ds_Parte.Trim())) & "')"
-                Ds_Filtro_OuE = Ds_Filtro_OuE & " AND (CD_ESTADO_ENTIDADE = '" & String.Join("' OR CD_ESTADO_ENTIDADE = '", Array.ConvertAll(Replace(txt_UF.Text, "'", "''").Split(";"c), Function(Ds_Parte As String) Ds_Parte.Trim())) & "')"
-                Ds_Filtro_NFS = Ds_Filtro_NFS & " AND (CD_ESTADO_ENTIDADE = '" & String.Join("' OR CD_ESTADO_ENTIDADE = '", Array.ConvertAll(Replace(txt_UF.Text, "'", "''").Split(";"c), Function(Ds_Parte As String) Ds_Parte.Trim())) & "')"
+                Dim Ds_Filtro_UF As String = " AND (CD_ESTADO_ENTIDADE = '" & String.Join("' OR CD_ESTADO_ENTIDADE = '", Array.ConvertAll(Replace(txt_UF.Text, "'", "''").Split(";"c), Function(Ds_Parte As String) Ds_Parte.Trim())) & "')"
+                Ds_Filtro_NFV = Ds_Filtro_NFV & Ds_Filtro_UF
+                Ds_Filtro_OuE = Ds_Filtro_OuE & Ds_Filtro_UF
+                Ds_Filtro_NFS = Ds_Filtro_NFS & Ds_Filtro_UF
             End If
 
             If Trim(txt_NrDocumento.Text) <> "" Then
