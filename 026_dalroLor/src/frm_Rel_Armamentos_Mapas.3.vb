@@ -156,10 +156,11 @@ Partial Public Class frm_Rel_Armamentos_Mapas
             ' Two spellings of the same customer list are built because the sales sources call the
             ' column CD_CLIENTE, while the issued-note and series sources call it CD_ENTIDADE.
             If Not String.IsNullOrEmpty(txtEntidade.Text) Then
-                sFiltroEntidadeFaturamento = String.Format(" AND (CD_CLIENTE IN ({0}))", String.Join(",", txtEntidade.Text.Split(";"c).Where(Function(x) IsNumeric(x))))
-                sFiltroEntidade = String.Format(" AND (CD_ENTIDADE IN ({0}))", String.Join(",", txtEntidade.Text.Split(";"c).Where(Function(x) IsNumeric(x))))
-                sFiltroDataEmitidas += String.Format(" AND (SEL_CONSULTA_ESTOQUE_SERIES_NOTAS_EMITIDAS.CD_ENTIDADE IN ({0}))", String.Join(",", txtEntidade.Text.Split(";"c).Where(Function(x) IsNumeric(x))))
-                sFiltroEmpresaFilial += String.Format(" AND (TBL_NOTAS_EMITIDAS.CD_ENTIDADE IN ({0}))", String.Join(",", txtEntidade.Text.Split(";"c).Where(Function(x) IsNumeric(x))))
+                Dim sEntidades As String = String.Join(",", txtEntidade.Text.Split(";"c).Where(Function(x) IsNumeric(x)))
+                sFiltroEntidadeFaturamento = String.Format(" AND (CD_CLIENTE IN ({0}))", sEntidades)
+                sFiltroEntidade = String.Format(" AND (CD_ENTIDADE IN ({0}))", sEntidades)
+                sFiltroDataEmitidas += String.Format(" AND (SEL_CONSULTA_ESTOQUE_SERIES_NOTAS_EMITIDAS.CD_ENTIDADE IN ({0}))", sEntidades)
+                sFiltroEmpresaFilial += String.Format(" AND (TBL_NOTAS_EMITIDAS.CD_ENTIDADE IN ({0}))", sEntidades)
             End If
             ' The range covers whole days, from midnight of the start date to 23:59:59 of the end
             ' date.
