@@ -277,6 +277,8 @@ Partial Public Class frm_Pre_Calculo_Importacao
     ''' </summary>
     Private Sub ed_Ordem_Compra_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ed_Ordem_Compra.Validating
 
+        Dim rs As New Recordset
+
         Try
             ' The empty-text test comes before the txt_DescCampo test, so an empty field always
             ' gets the required-field error and a cleared label.
@@ -299,7 +301,6 @@ Partial Public Class frm_Pre_Calculo_Importacao
                 ' Without it the waiting message may never appear.
                 System.Windows.Forms.Application.DoEvents()
 
-                Dim rs As New Recordset
                 Dim sSql As String
 
                 With rs
@@ -328,14 +329,9 @@ Partial Public Class frm_Pre_Calculo_Importacao
                         ' DS_ENTIDADE fills both the order label and the supplier label, and
                         ' CD_ENTIDADE goes into txt_Fornecedor. The order therefore decides the
                         ' supplier.
-                        Try
-                            lbl_Ordem_Compra.Text = .Fields("DS_ENTIDADE").Value
-                            txt_Fornecedor.Text = .Fields("CD_ENTIDADE").Value
-                            lbl_Fornecedor.Text = .Fields("DS_ENTIDADE").Value
-                        Catch
-                            .Close()
-                            Throw
-                        End Try
+                        lbl_Ordem_Compra.Text = .Fields("DS_ENTIDADE").Value
+                        txt_Fornecedor.Text = .Fields("CD_ENTIDADE").Value
+                        lbl_Fornecedor.Text = .Fields("DS_ENTIDADE").Value
 
                         ' On a match this passes an empty message, whereas the failure paths pass
                         ' error text.
@@ -347,8 +343,8 @@ Partial Public Class frm_Pre_Calculo_Importacao
                     .Close()
                 End With
 
-                ' The reference is released only after Close. An exception while reading the
-                ' fields closes the recordset before reaching the catch path.
+                ' The reference is released only after Close. After an exception the catch path
+                ' closes the recordset.
                 rs = Nothing
             Else
                 lbl_Ordem_Compra.Text = ""
@@ -358,6 +354,7 @@ Partial Public Class frm_Pre_Calculo_Importacao
         Catch ex As Exception
             ' A lookup or database error ends here without setting e.Cancel, so focus can leave
             ' with the labels partly updated.
+            Fechar_Recordset(rs)
             Call Trata_Erros(ex.Message & vbNewLine &
                              "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
