@@ -125,9 +125,7 @@ Partial Public Class frm_Pre_Venda
                             End If
                         End If
                     End If
-                    If .State = 1 Then
-                        .Close()
-                    End If
+                    Fechar_Recordset(RS)
                     RS = Nothing
                 End With
 
