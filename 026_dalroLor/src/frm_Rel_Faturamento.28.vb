@@ -115,9 +115,11 @@ Partial Public Class frm_Rel_Faturamento
             End If
 
         Catch ex As Exception
-            ' An exception is reported through Trata_Erros and not rethrown. If it happens before
-            ' e.Cancel is set, validation passes and focus moves on with the label unchanged.
+            ' An exception is reported through Trata_Erros and not rethrown. Validation is then
+            ' cancelled, so focus stays in the box until the code can be checked.
             Call Trata_Erros(ex.Message + vbCrLf + "Natureza do Evento: " + System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
+
+            e.Cancel = True
         End Try
 
     End Sub
