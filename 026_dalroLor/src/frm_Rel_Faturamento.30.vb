@@ -15,6 +15,7 @@ Partial Public Class frm_Rel_Faturamento
     ''' miss keeps focus in the box, and a hit shows the description.
     ''' </summary>
     Private Sub txt_Tipo_Item_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Tipo_Item.Validating
+        Dim Rst_Pesq As New Recordset
         Try
             ' Leaving here skips both the label reset and the error-icon reset, so whatever the
             ' label and icon showed before stays as it was.
@@ -27,7 +28,6 @@ Partial Public Class frm_Rel_Faturamento
                 ' processes any other pending messages at this point.
                 Call Application.DoEvents()
 
-                Dim Rst_Pesq As New Recordset
                 Dim SQL As String
 
                 With Rst_Pesq
@@ -67,6 +67,7 @@ Partial Public Class frm_Rel_Faturamento
         Catch ex As Exception
             ' An exception lands here with e.Cancel still False, so a failed lookup does not hold
             ' focus in the box.
+            Fechar_Recordset(Rst_Pesq)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -139,13 +140,13 @@ Partial Public Class frm_Rel_Faturamento
     End Sub
 
     Private Sub txt_Tipo_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Tipo.Validating
+        Dim Rst_Pesq As New Recordset
         Try
             If txt_Tipo.Text = Variaveis.txt_DescCampo Then Exit Sub
             If IsNumeric(Me.txt_Tipo.Text) = True Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tipo."
                 Call Application.DoEvents()
 
-                Dim Rst_Pesq As New Recordset
                 Dim SQL As String
 
                 With Rst_Pesq
@@ -183,6 +184,7 @@ Partial Public Class frm_Rel_Faturamento
             End If
 
         Catch ex As Exception
+            Fechar_Recordset(Rst_Pesq)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 
         End Try
@@ -232,13 +234,13 @@ Partial Public Class frm_Rel_Faturamento
     End Sub
 
     Private Sub txt_Status_Situacao_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Status_Situacao.Validating
+        Dim Rst_Pesq As New Recordset
         Try
             If Me.txt_Status_Situacao.Text = Variaveis.txt_DescCampo Then Exit Sub
             If IsNumeric(Me.txt_Status_Situacao.Text) = True Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Situação."
                 Call Application.DoEvents()
 
-                Dim Rst_Pesq As New Recordset
                 Dim SQL As String
 
                 With Rst_Pesq
@@ -271,6 +273,7 @@ Partial Public Class frm_Rel_Faturamento
             End If
 
         Catch ex As Exception
+            Fechar_Recordset(Rst_Pesq)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 
         End Try
@@ -313,13 +316,13 @@ Partial Public Class frm_Rel_Faturamento
     End Sub
 
     Private Sub txt_Tipo_Embalagem_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Tipo_Embalagem.Validating
+        Dim Rst_Pesq As New Recordset
         Try
             If Me.txt_Tipo_Embalagem.Text = Variaveis.txt_DescCampo Then Exit Sub
             If IsNumeric(Me.txt_Tipo_Embalagem.Text) = True Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tipo de Embalagem."
                 Call Application.DoEvents()
 
-                Dim Rst_Pesq As New Recordset
                 Dim SQL As String
 
                 With Rst_Pesq
@@ -352,6 +355,7 @@ Partial Public Class frm_Rel_Faturamento
             End If
 
         Catch ex As Exception
+            Fechar_Recordset(Rst_Pesq)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 
         End Try
@@ -394,13 +398,13 @@ Partial Public Class frm_Rel_Faturamento
     End Sub
 
     Private Sub txt_Tipo_Entidade_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Tipo_Entidade.Validating
+        Dim Rst_Pesq As New Recordset
         Try
             If Me.txt_Tipo_Entidade.Text = Variaveis.txt_DescCampo Then Exit Sub
             If IsNumeric(Me.txt_Tipo_Entidade.Text) = True Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tipo Entidade."
                 Call Application.DoEvents()
 
-                Dim Rst_Pesq As New Recordset
                 Dim SQL As String
 
                 With Rst_Pesq
@@ -434,6 +438,7 @@ Partial Public Class frm_Rel_Faturamento
             End If
 
         Catch ex As Exception
+            Fechar_Recordset(Rst_Pesq)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 
         End Try
@@ -475,13 +480,13 @@ Partial Public Class frm_Rel_Faturamento
     End Sub
 
     Private Sub txt_Frete_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Frete.Validating
+        Dim Rst_Pesq As New Recordset
         Try
             If Me.txt_Frete.Text = Variaveis.txt_DescCampo Then Exit Sub
             If IsNumeric(Me.txt_Frete.Text) = True Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Frete."
                 Call Application.DoEvents()
 
-                Dim Rst_Pesq As New Recordset
                 Dim SQL As String
 
                 With Rst_Pesq
@@ -512,6 +517,7 @@ Partial Public Class frm_Rel_Faturamento
                 Call Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Frete, "", ErrorIconAlignment.MiddleLeft)
             End If
         Catch ex As Exception
+            Fechar_Recordset(Rst_Pesq)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
