@@ -559,8 +559,10 @@ Partial Public Class frm_Rel_Faturamento
 
             Else
 
-                ' A non-numeric or empty code clears only the description.
+                ' A non-numeric or empty code clears the description and the error icon.
                 lbl_Vendedor_Indicador_Venda.Text = ""
+
+                Call Provider_Erro(frm_Principal.ErrorProvider, txt_Vendedor_Indicador_Venda, "", ErrorIconAlignment.MiddleLeft)
 
             End If
 
