@@ -433,6 +433,11 @@ Partial Public Class frm_Rel_Faturamento
                     End Try
                 Loop
 
+                If Achei = False Then
+                    lbl_Tipo_Pedido.Text = ""
+                    Exit Sub
+                End If
+
                 SQL = String.Empty
                 If Rst.RecordCount = 0 Then
                     Provider_Erro(frm_Principal.ErrorProvider, txt_Tipo_Pedido, _
@@ -562,6 +567,11 @@ Partial Public Class frm_Rel_Faturamento
                         If Get_DeadLock(GetCurrentMethod.Name, Me.Name, ex.Message & vbNewLine & "Comando: " & SQL) = False Then Exit Do
                     End Try
                 Loop
+
+                If Achei = False Then
+                    lbl_Obra.Text = ""
+                    Exit Sub
+                End If
 
                 SQL = String.Empty
                 If Rst.RecordCount = 0 Then
