@@ -232,7 +232,7 @@ Partial Public Class frm_Rel_Faturamento
                 ' Equal dates pass. For example, initial 05/03 and final 01/03 flags the final
                 ' box. The check only sets the error icon and does not cancel, so focus can still
                 ' leave.
-                If CDate(txt_DataGarantia_Final.Text) < CDate(txt_DataGarantia_Inicial.Text) Then
+                If IsDate(txt_DataGarantia_Inicial.Text) AndAlso CDate(txt_DataGarantia_Final.Text) < CDate(txt_DataGarantia_Inicial.Text) Then
 
                     Provider_Erro(frm_Principal.ErrorProvider, txt_DataGarantia_Final, "A Data Final deve ser Maior que a Data Inicial.", ErrorIconAlignment.MiddleLeft)
 
