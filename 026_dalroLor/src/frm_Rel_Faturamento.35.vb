@@ -111,6 +111,7 @@ Partial Public Class frm_Rel_Faturamento
         End Try
     End Sub
     Public Sub Gerar_Dados_Ultima_Compra_Estoque_Gerencial()
+        Dim cn As New ADODB.Recordset
         Try
             Call Loading_Inicia(False)
 
@@ -118,7 +119,6 @@ Partial Public Class frm_Rel_Faturamento
             Application.DoEvents()
 
             Dim StrSql As String = String.Empty
-            Dim cn As New ADODB.Recordset
 
             If cn.State = ADODB.ObjectStateEnum.adStateOpen Then cn.Close()
             cn.ActiveConnection = CnBanco
@@ -185,6 +185,7 @@ Partial Public Class frm_Rel_Faturamento
             Call Loading_Fim(False)
 
         Catch ex As Exception
+            Fechar_Recordset(cn)
             Trata_Erros(ex.Message & vbCrLf &
                         "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name _
                         , Me.Name, Nothing)
