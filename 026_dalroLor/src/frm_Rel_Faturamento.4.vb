@@ -137,7 +137,7 @@ Partial Public Class frm_Rel_Faturamento
                                     ' faturamento table.
                                     Ds_Formula_Relatorio = "{SRE_TMP_PDV_REDUCAO_Z.CD_USUARIO} = " & Codigo_Usuario
                                     frm_Chamou = Mid(Me.Name, 1, 19) & "_Faturamento"
-                                Case "C. ABC", "C. ABC - Valor", "C. ABC - Qtde", "C. ABC - Grupo", "C. ABC - Grupo Valor", "C. ABC - Grupo Qtde", "C. ABC - SubGrupo", "C. ABC - SubGrupo Valor", "C. ABC - SubGrupo Qtde"
+                                Case "C. ABC", "C. ABC - Valor", "C. ABC - Qtde", "C. ABC - Grupo", "C. ABC - Grupo Valor", "C. ABC - Grupo Qtde", "C. ABC - SubGrupo", "C. ABC - SubGrupo Valor", "C. ABC - SubGrupo Qtde", "C. ABC - SubG. Valor", "C. ABC - SubG. Qtde", "C. ABC - Marca Valor", "C. ABC - Marca Qtde"
                                     ' The doubled braces in this interpolated string are literal
                                     ' braces. With Codigo_Usuario = 7 the result is
                                     ' "{SRE_TMP_FATURAMENTO.CD_USUARIO} = 7", the same text the
