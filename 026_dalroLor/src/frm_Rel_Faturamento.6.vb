@@ -140,9 +140,9 @@ Partial Public Class frm_Rel_Faturamento
 
             If Trim(txt_Marca_Equipamento.Text) <> "" Then
                 Call Codigos_Filtro(txt_Marca_Equipamento.Text)
-                ' Matches orders whose own brand or any of whose equipment brands equals the code.
-                StrFiltroDataLancamento += " AND (CD_ORDEM IN (SELECT CD_ORDEM FROM TBL_ORDEM_SERVICO WHERE CD_MARCA = " & txt_Marca_Equipamento.Text & " UNION SELECT CD_ORDEM FROM TBL_ORDEM_SERVICO_EQUIPAMENTOS WHERE CD_MARCA = " & txt_Marca_Equipamento.Text & "))"
-                StrFiltroDataLancamentoServico += " AND (CD_ORDEM IN (SELECT CD_ORDEM FROM TBL_ORDEM_SERVICO WHERE CD_MARCA = " & txt_Marca_Equipamento.Text & " UNION SELECT CD_ORDEM FROM TBL_ORDEM_SERVICO_EQUIPAMENTOS WHERE CD_MARCA = " & txt_Marca_Equipamento.Text & "))"
+                ' Matches orders whose own brand or any of whose equipment brands is one of the codes.
+                StrFiltroDataLancamento += " AND (CD_ORDEM IN (SELECT CD_ORDEM FROM TBL_ORDEM_SERVICO WHERE CD_MARCA IN (" & Replace(txt_Marca_Equipamento.Text, ";", ",") & ") UNION SELECT CD_ORDEM FROM TBL_ORDEM_SERVICO_EQUIPAMENTOS WHERE CD_MARCA IN (" & Replace(txt_Marca_Equipamento.Text, ";", ",") & ")))"
+                StrFiltroDataLancamentoServico += " AND (CD_ORDEM IN (SELECT CD_ORDEM FROM TBL_ORDEM_SERVICO WHERE CD_MARCA IN (" & Replace(txt_Marca_Equipamento.Text, ";", ",") & ") UNION SELECT CD_ORDEM FROM TBL_ORDEM_SERVICO_EQUIPAMENTOS WHERE CD_MARCA IN (" & Replace(txt_Marca_Equipamento.Text, ";", ",") & ")))"
             End If
 
 
@@ -219,8 +219,13 @@ Partial Public Class frm_Rel_Faturamento
 
             ' Only a valid final warranty date turns this filter on.
             If IsDate(txt_DataGarantia_Final.Text) Then
-                StrFiltroDataLancamento += " AND (DT_GARANTIA >= CONVERT(DATETIME, '" & Format(CDate(txt_DataGarantia_Inicial.Text), "yyyy-MM-dd") & "', 102) AND DT_GARANTIA <= CONVERT(DATETIME, '" & Format(CDate(txt_DataGarantia_Final.Text), "yyyy-MM-dd") & "', 102))"
-                StrFiltroDataLancamentoServico += " AND (DT_GARANTIA >= CONVERT(DATETIME, '" & Format(CDate(txt_DataGarantia_Inicial.Text), "yyyy-MM-dd") & "', 102) AND DT_GARANTIA <= CONVERT(DATETIME, '" & Format(CDate(txt_DataGarantia_Final.Text), "yyyy-MM-dd") & "', 102))"
+                If IsDate(txt_DataGarantia_Inicial.Text) Then
+                    StrFiltroDataLancamento += " AND (DT_GARANTIA >= CONVERT(DATETIME, '" & Format(CDate(txt_DataGarantia_Inicial.Text), "yyyy-MM-dd") & "', 102) AND DT_GARANTIA <= CONVERT(DATETIME, '" & Format(CDate(txt_DataGarantia_Final.Text), "yyyy-MM-dd") & "', 102))"
+                    StrFiltroDataLancamentoServico += " AND (DT_GARANTIA >= CONVERT(DATETIME, '" & Format(CDate(txt_DataGarantia_Inicial.Text), "yyyy-MM-dd") & "', 102) AND DT_GARANTIA <= CONVERT(DATETIME, '" & Format(CDate(txt_DataGarantia_Final.Text), "yyyy-MM-dd") & "', 102))"
+                Else
+                    StrFiltroDataLancamento += " AND (DT_GARANTIA <= CONVERT(DATETIME, '" & Format(CDate(txt_DataGarantia_Final.Text), "yyyy-MM-dd") & "', 102))"
+                    StrFiltroDataLancamentoServico += " AND (DT_GARANTIA <= CONVERT(DATETIME, '" & Format(CDate(txt_DataGarantia_Final.Text), "yyyy-MM-dd") & "', 102))"
+                End If
             End If
 
             ' A ';' list fails IsNumeric, so only a single code adds this condition.
