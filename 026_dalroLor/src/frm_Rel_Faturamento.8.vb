@@ -24,6 +24,10 @@ Partial Public Class frm_Rel_Faturamento
             End If
 
 
+            For Each filtroCodigos As String In New String() {ed_Empresa.Text, ed_Filial.Text, txt_Pedido.Text, txt_Entidade.Text, txt_Vendedor.Text, txt_Grupo_Entidade.Text, txt_Produto.Text, txt_Servico.Text, txt_SubGrupo.Text, txt_Grupo.Text, txt_Status.Text, txt_Veiculo.Text, txt_Regiao.Text, txt_Cidade.Text, txt_Estado.Text, txt_Tipo_Embalagem.Text, txt_Tipo_Entidade.Text, txt_Classificacao.Text, txt_Transportador.Text, txt_Frete.Text, txt_Carteira.Text, txt_FrPagto.Text, txt_Obra.Text, txt_Marca.Text}
+                If Trim(filtroCodigos) <> "" Then Call Codigos_Filtro(filtroCodigos)
+            Next
+
             Call Loading_Inicia(False)
 
             Dim SqlWhereItem As String = String.Empty
@@ -164,13 +168,13 @@ Partial Public Class frm_Rel_Faturamento
             End If
 
             If Trim(txt_Vendedor_Indicador_Venda.Text) <> "" Then
-                SqlWhereItem = SqlWhereItem & " AND (CD_VENDEDOR_INDICADOR = '" & Replace(txt_Vendedor_Indicador_Venda.Text, ";", "' OR CD_VENDEDOR_INDICADOR = '") & "')"
-                SqlWhereServico = SqlWhereServico & " AND (CD_VENDEDOR_INDICADOR = '" & Replace(txt_Vendedor_Indicador_Venda.Text, ";", "' OR CD_VENDEDOR_INDICADOR = '") & "')"
+                SqlWhereItem = SqlWhereItem & " AND (CD_VENDEDOR_INDICADOR = '" & Replace(Replace(txt_Vendedor_Indicador_Venda.Text, "'", "''"), ";", "' OR CD_VENDEDOR_INDICADOR = '") & "')"
+                SqlWhereServico = SqlWhereServico & " AND (CD_VENDEDOR_INDICADOR = '" & Replace(Replace(txt_Vendedor_Indicador_Venda.Text, "'", "''"), ";", "' OR CD_VENDEDOR_INDICADOR = '") & "')"
             End If
 
             If Trim(txt_Tipo_Pedido.Text) <> "" Then
-                SqlWhereItem = SqlWhereItem & " AND (CD_TIPO_PEDIDO = '" & Replace(txt_Tipo_Pedido.Text, ";", "' OR CD_TIPO_PEDIDO = '") & "')"
-                SqlWhereServico = SqlWhereServico & " AND (CD_TIPO_PEDIDO = '" & Replace(txt_Tipo_Pedido.Text, ";", "' OR CD_TIPO_PEDIDO = '") & "')"
+                SqlWhereItem = SqlWhereItem & " AND (CD_TIPO_PEDIDO = '" & Replace(Replace(txt_Tipo_Pedido.Text, "'", "''"), ";", "' OR CD_TIPO_PEDIDO = '") & "')"
+                SqlWhereServico = SqlWhereServico & " AND (CD_TIPO_PEDIDO = '" & Replace(Replace(txt_Tipo_Pedido.Text, "'", "''"), ";", "' OR CD_TIPO_PEDIDO = '") & "')"
             End If
 
             If Trim(txt_Marca.Text) <> "" Then
@@ -179,7 +183,7 @@ Partial Public Class frm_Rel_Faturamento
             End If
 
             If Trim(txt_Tipo.Text) <> "" Then
-                SqlWhereItem = SqlWhereItem & " AND (CD_TIPO = '" & Replace(txt_Tipo.Text, ";", "' OR CD_TIPO = '") & "')"
+                SqlWhereItem = SqlWhereItem & " AND (CD_TIPO = '" & Replace(Replace(txt_Tipo.Text, "'", "''"), ";", "' OR CD_TIPO = '") & "')"
             End If
 
             frm_Principal.st_Status.Text = "Aguarde... Limpando Tabelas Temporárias."
@@ -228,7 +232,7 @@ Partial Public Class frm_Rel_Faturamento
 
                 Case Else
 
-                    If Trim(txt_Servico.Text) = "" Or Trim(txt_Produto.Text) <> "" Or cmb_Data_Filtrar.SelectedIndex = 3 Then
+                    If (Trim(txt_Servico.Text) = "" Or Trim(txt_Produto.Text) <> "" Or cmb_Data_Filtrar.SelectedIndex = 3) Or (Trim(txt_Servico.Text) <> "" Or (Trim(txt_Produto.Text) = "" AndAlso cmb_Data_Filtrar.SelectedIndex <> 3)) Then
                         frm_Principal.st_Status.Text = "Aguarde... Gerando Dados Produtos."
                         Application.DoEvents()
 
@@ -236,6 +240,8 @@ Partial Public Class frm_Rel_Faturamento
                             "SRE_REL_PEDIDOS",
                             "SRE_REL_PEDIDOS_SERVICOS"
                         }
+                            If tabela = "SRE_REL_PEDIDOS" AndAlso Not (Trim(txt_Servico.Text) = "" Or Trim(txt_Produto.Text) <> "" Or cmb_Data_Filtrar.SelectedIndex = 3) Then Continue For
+                            If tabela = "SRE_REL_PEDIDOS_SERVICOS" AndAlso Not (Trim(txt_Servico.Text) <> "" Or (Trim(txt_Produto.Text) = "" AndAlso cmb_Data_Filtrar.SelectedIndex <> 3)) Then Continue For
                             ConexaoBd.CnBanco.Execute(RetornarSqlFiltroMultiplasFormasPagamentoFaturamento(cmb_Layout.Text,
                                                                                                            ObterSqlInserirPedido(),
                                                                                                            If(tabela = "SRE_REL_PEDIDOS", ObterSqlConsultaPedidoItem(SqlWhereItem), ObterSqlConsultaPedidoServico(SqlWhereServico)),
