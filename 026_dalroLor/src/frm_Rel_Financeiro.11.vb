@@ -65,10 +65,12 @@ Partial Public Class frm_Rel_Financeiro
 
             If Trim(ed_Empresa.Text) <> "" Then
                 StrSQL &= " AND (SRE_REL_ENTIDADES_ADIANTAMENTOS.CD_EMPRESA = " & Lista_Codigos(ed_Empresa.Text, " OR CD_EMPRESA = ") & ")"
+                StrSQLSaldoInicial &= " AND (CD_EMPRESA = " & Lista_Codigos(ed_Empresa.Text, " OR CD_EMPRESA = ") & ")"
             End If
 
             If Trim(ed_Filial.Text) <> "" Then
                 StrSQL &= " AND (SRE_REL_ENTIDADES_ADIANTAMENTOS.CD_FILIAL = " & Lista_Codigos(ed_Filial.Text, " OR CD_FILIAL = ") & ")"
+                StrSQLSaldoInicial &= " AND (CD_FILIAL = " & Lista_Codigos(ed_Filial.Text, " OR CD_FILIAL = ") & ")"
             End If
 
             If Trim(txt_Entidade.Text) <> "" Then
@@ -77,6 +79,7 @@ Partial Public Class frm_Rel_Financeiro
 
             If Trim(txt_Conta_Corrente.Text) <> "" Then
                 StrSQL &= " AND (SRE_REL_ENTIDADES_ADIANTAMENTOS.CD_CONTA_CORRENTE_ENTRADA = " & Lista_Codigos(txt_Conta_Corrente.Text, " OR CD_CONTA_CORRENTE_ENTRADA = ") & ")"
+                StrSQLSaldoInicial &= " AND (CD_CONTA_CORRENTE_ENTRADA = " & Lista_Codigos(txt_Conta_Corrente.Text, " OR CD_CONTA_CORRENTE_ENTRADA = ") & ")"
             End If
 
             tipoEntidade = ""
@@ -94,8 +97,8 @@ Partial Public Class frm_Rel_Financeiro
             End If
 
             StrSQL &= tipoEntidade
-            ' The opening balance gets only the entity-type filter. Company, branch, account and
-            ' the Recebimentos layout narrow the listed rows but not VL_SALDO_INICIAL.
+            ' The opening balance gets the entity-type, company, branch and account filters. The
+            ' Recebimentos layout narrows the listed rows but not VL_SALDO_INICIAL.
             StrSQLSaldoInicial &= String.Format("{0}", tipoEntidade)
 
             ' Combined with the entity-type filter, not instead of it. Choosing suppliers with
@@ -122,10 +125,9 @@ Partial Public Class frm_Rel_Financeiro
                     .ActiveConnection = CnBanco
                     .CursorLocation = CursorLocationEnum.adUseClient
 
-                    ' Only rows in the period are summed, not VL_SALDO_INICIAL. An entity with
-                    ' entries of 500 and exits of 500 is removed even if it had an opening
-                    ' balance.
-                    SqlAux = "SELECT CD_ENTIDADE FROM DBO.TMP_ENTIDADES_ADIANTAMENTOS WHERE CD_USUARIO = " & Codigo_Usuario & " GROUP BY CD_ENTIDADE HAVING SUM(VL_ENTRADA) - SUM(VL_SAIDA) = 0"
+                    ' The period rows are summed together with the entity's VL_SALDO_INICIAL, so
+                    ' only an entity whose whole balance is zero is removed.
+                    SqlAux = "SELECT CD_ENTIDADE FROM DBO.TMP_ENTIDADES_ADIANTAMENTOS WHERE CD_USUARIO = " & Codigo_Usuario & " GROUP BY CD_ENTIDADE HAVING ISNULL(MAX(VL_SALDO_INICIAL), 0) + SUM(VL_ENTRADA) - SUM(VL_SAIDA) = 0"
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, RsAux, SqlAux)
 
                     SqlAux = String.Empty
