@@ -26,12 +26,22 @@ Partial Public Class frm_Rel_Financeiro
     ''' Keeps only digits and ';' so that the text joined into the SQL below holds nothing but a
     ''' code list. For example, "12; 3a;7" becomes "12;3;7", and Replace then turns that into
     ''' "CD_EMPRESA = 12 OR CD_EMPRESA = 3 OR CD_EMPRESA = 7" inside the caller's parentheses.
+    ''' Spaces also separate codes, empty terms are skipped, and with no code at all "NULL" is
+    ''' returned, which matches no row.
     ''' </summary>
     Private Shared Function Filtro_Codigos(ByVal texto As String) As String
         Dim sb As New StringBuilder()
-        For Each ch As Char In texto
-            If (ch >= "0"c AndAlso ch <= "9"c) OrElse ch = ";"c Then sb.Append(ch)
+        Dim atual As New StringBuilder()
+        For Each ch As Char In texto & ";"
+            If ch >= "0"c AndAlso ch <= "9"c Then
+                atual.Append(ch)
+            ElseIf (ch = ";"c OrElse Char.IsWhiteSpace(ch)) AndAlso atual.Length > 0 Then
+                If sb.Length > 0 Then sb.Append(";"c)
+                sb.Append(atual.ToString())
+                atual.Length = 0
+            End If
         Next
+        If sb.Length = 0 Then Return "NULL"
         Return sb.ToString()
     End Function
 
@@ -182,8 +192,8 @@ Partial Public Class frm_Rel_Financeiro
             End If
 
             If IsNumeric(txt_NrDocumento_Inicial.Text) And IsNumeric(txt_NrDocumento_Final.Text) Then
-                Qr_Sql = Qr_Sql + " AND (NR_DOCUMENTO BETWEEN " & txt_NrDocumento_Inicial.Text & " AND " & txt_NrDocumento_Final.Text & ")"
-                Qr_Sql_Cheques = Qr_Sql_Cheques + " AND (NR_DOCUMENTO BETWEEN " & txt_NrDocumento_Inicial.Text & " AND " & txt_NrDocumento_Final.Text & ")"
+                Qr_Sql = Qr_Sql + " AND (NR_DOCUMENTO BETWEEN " & CDec(txt_NrDocumento_Inicial.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & " AND " & CDec(txt_NrDocumento_Final.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
+                Qr_Sql_Cheques = Qr_Sql_Cheques + " AND (NR_DOCUMENTO BETWEEN " & CDec(txt_NrDocumento_Inicial.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & " AND " & CDec(txt_NrDocumento_Final.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
             End If
 
             If Trim(txt_Moeda.Text) <> "" Then
@@ -419,7 +429,7 @@ Partial Public Class frm_Rel_Financeiro
                             End If
 
                             If IsNumeric(txt_NrDocumento_Inicial.Text) And IsNumeric(txt_NrDocumento_Final.Text) Then
-                                Qr_Sql = Qr_Sql + " AND (NR_DOCUMENTO BETWEEN " & txt_NrDocumento_Inicial.Text & " AND " & txt_NrDocumento_Final.Text & ")"
+                                Qr_Sql = Qr_Sql + " AND (NR_DOCUMENTO BETWEEN " & CDec(txt_NrDocumento_Inicial.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & " AND " & CDec(txt_NrDocumento_Final.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
                             End If
 
                             If Trim(txt_Carteira.Text) <> "" Then
