@@ -212,7 +212,8 @@ Partial Public Class frm_Rel_Financeiro
 
                 ' Rows from the payable-titles view are tagged DS_ORIGEM 'CR'. VL_COTACAO is a
                 ' single constant taken from txt_Cotacao_Moeda, with ',' changed to '.' so that a
-                ' typed "5,25" reaches SQL as 5.25.
+                ' typed "5,25" reaches SQL as 5.25. An empty box gives 0, as Formata_Campos
+                ' sets it.
                 ConexaoBd.CnBanco.Execute("INSERT INTO DBO.TMP_FINANCEIRO_CONTAS_APAGAR(" & _
                 "CD_USUARIO,             " & _
                 "CD_LANCAMENTO, " & _
@@ -258,7 +259,7 @@ Partial Public Class frm_Rel_Financeiro
                 "VL_SALDO, " & _
                 "CD_MOEDA, " & _
                 "DS_MOEDA, " & _
-                 Replace(Filtro_Numerico(txt_Cotacao_Moeda.Text), ",", ".") & " " & _
+                 If(Trim(Filtro_Numerico(txt_Cotacao_Moeda.Text)) = "", "0", Replace(Filtro_Numerico(txt_Cotacao_Moeda.Text), ",", ".")) & " " & _
                 "FROM DBO.SRE_FINANCEIRO_TITULOS_APAGAR " & _
                 "WHERE (" & sSql & ")")
 
