@@ -88,11 +88,11 @@ Partial Public Class frm_Rel_Financeiro
                 If textoData = "DT_COMPETENCIA" Then
 
                     If Not isCheque Then
-                        sb.Append($" AND ({textoData} BETWEEN CONVERT(DATETIME, '{Format(CDate(txtDInicial2.Text), "yyyy-MM-dd")}', 102) AND CONVERT(DATETIME, '{Format(CDate(txtDFinal2.Text), "yyyy-MM-dd")}', 102))")
+                        sb.Append($" AND (CONVERT(DATE, {textoData}) BETWEEN CONVERT(DATETIME, '{Format(CDate(txtDInicial2.Text), "yyyy-MM-dd")}', 102) AND CONVERT(DATETIME, '{Format(CDate(txtDFinal2.Text), "yyyy-MM-dd")}', 102))")
                     End If
 
                 Else
-                    sb.Append($" AND ({textoData} BETWEEN CONVERT(DATETIME, '{Format(CDate(txtDInicial2.Text), "yyyy-MM-dd")}', 102) AND CONVERT(DATETIME, '{Format(CDate(txtDFinal2.Text), "yyyy-MM-dd")}', 102))")
+                    sb.Append($" AND (CONVERT(DATE, {textoData}) BETWEEN CONVERT(DATETIME, '{Format(CDate(txtDInicial2.Text), "yyyy-MM-dd")}', 102) AND CONVERT(DATETIME, '{Format(CDate(txtDFinal2.Text), "yyyy-MM-dd")}', 102))")
                 End If
 
             End If
@@ -104,11 +104,11 @@ Partial Public Class frm_Rel_Financeiro
                 If textoData = "DT_COMPETENCIA" Then
 
                     If Not isCheque Then
-                        sb.Append($" AND ({textoData} BETWEEN CONVERT(DATETIME, '{Format(CDate(txtDInicial3.Text), "yyyy-MM-dd")}', 102) AND CONVERT(DATETIME, '{Format(CDate(txtDFinal3.Text), "yyyy-MM-dd")}', 102))")
+                        sb.Append($" AND (CONVERT(DATE, {textoData}) BETWEEN CONVERT(DATETIME, '{Format(CDate(txtDInicial3.Text), "yyyy-MM-dd")}', 102) AND CONVERT(DATETIME, '{Format(CDate(txtDFinal3.Text), "yyyy-MM-dd")}', 102))")
                     End If
 
                 Else
-                    sb.Append($" AND ({textoData} BETWEEN CONVERT(DATETIME, '{Format(CDate(txtDInicial3.Text), "yyyy-MM-dd")}', 102) AND CONVERT(DATETIME, '{Format(CDate(txtDFinal3.Text), "yyyy-MM-dd")}', 102))")
+                    sb.Append($" AND (CONVERT(DATE, {textoData}) BETWEEN CONVERT(DATETIME, '{Format(CDate(txtDInicial3.Text), "yyyy-MM-dd")}', 102) AND CONVERT(DATETIME, '{Format(CDate(txtDFinal3.Text), "yyyy-MM-dd")}', 102))")
                 End If
 
             End If
@@ -119,11 +119,11 @@ Partial Public Class frm_Rel_Financeiro
                 If textoData = "DT_COMPETENCIA" Then
 
                     If Not isCheque Then
-                        sb.Append($" AND ({textoData} BETWEEN CONVERT(DATETIME, '{Format(CDate(txtDInicial4.Text), "yyyy-MM-dd")}', 102) AND CONVERT(DATETIME, '{Format(CDate(txtDFinal4.Text), "yyyy-MM-dd")}', 102))")
+                        sb.Append($" AND (CONVERT(DATE, {textoData}) BETWEEN CONVERT(DATETIME, '{Format(CDate(txtDInicial4.Text), "yyyy-MM-dd")}', 102) AND CONVERT(DATETIME, '{Format(CDate(txtDFinal4.Text), "yyyy-MM-dd")}', 102))")
                     End If
 
                 Else
-                    sb.Append($" AND ({textoData} BETWEEN CONVERT(DATETIME, '{Format(CDate(txtDInicial4.Text), "yyyy-MM-dd")}', 102) AND CONVERT(DATETIME, '{Format(CDate(txtDFinal4.Text), "yyyy-MM-dd")}', 102))")
+                    sb.Append($" AND (CONVERT(DATE, {textoData}) BETWEEN CONVERT(DATETIME, '{Format(CDate(txtDInicial4.Text), "yyyy-MM-dd")}', 102) AND CONVERT(DATETIME, '{Format(CDate(txtDFinal4.Text), "yyyy-MM-dd")}', 102))")
                 End If
 
             End If
@@ -134,11 +134,11 @@ Partial Public Class frm_Rel_Financeiro
                 If textoData = "DT_COMPETENCIA" Then
 
                     If Not isCheque Then
-                        sb.Append($" AND ({textoData} BETWEEN CONVERT(DATETIME, '{Format(CDate(txtDInicial5.Text), "yyyy-MM-dd")}', 102) AND CONVERT(DATETIME, '{Format(CDate(txtDFinal5.Text), "yyyy-MM-dd")}', 102))")
+                        sb.Append($" AND (CONVERT(DATE, {textoData}) BETWEEN CONVERT(DATETIME, '{Format(CDate(txtDInicial5.Text), "yyyy-MM-dd")}', 102) AND CONVERT(DATETIME, '{Format(CDate(txtDFinal5.Text), "yyyy-MM-dd")}', 102))")
                     End If
 
                 Else
-                    sb.Append($" AND ({textoData} BETWEEN CONVERT(DATETIME, '{Format(CDate(txtDInicial5.Text), "yyyy-MM-dd")}', 102) AND CONVERT(DATETIME, '{Format(CDate(txtDFinal5.Text), "yyyy-MM-dd")}', 102))")
+                    sb.Append($" AND (CONVERT(DATE, {textoData}) BETWEEN CONVERT(DATETIME, '{Format(CDate(txtDInicial5.Text), "yyyy-MM-dd")}', 102) AND CONVERT(DATETIME, '{Format(CDate(txtDFinal5.Text), "yyyy-MM-dd")}', 102))")
                 End If
 
             End If
