@@ -126,7 +126,7 @@ Partial Public Class frm_Rel_Financeiro
                     SqlDiario = SqlDiario & " AND X_SUSTADO = 1"
                 Case 9
                     Sql = Sql & " AND X_BAIXADO = 1"
-                    SqlDiario = SqlDiario & " AND X_SUSTADO = 1"
+                    SqlDiario = SqlDiario & " AND X_BAIXADO = 1"
                 Case 10
                     Sql = Sql & " AND X_CANCELADO = 1"
                 Case 11
@@ -767,8 +767,11 @@ Partial Public Class frm_Rel_Financeiro
         If texto Is Nothing Then Return ""
         ' Only digits and ";" survive, so ";" is the one code separator a user can type. "12;
         ' 7a;30" becomes "12;7;30", but "1,2" becomes "12" and "-5" becomes "5". Callers turn the
-        ' result into OR chains or IN lists.
-        Return New String(texto.Where(Function(c) (c >= "0"c AndAlso c <= "9"c) OrElse c = ";"c).ToArray())
+        ' result into OR chains or IN lists. Empty entries are dropped, and when no code remains
+        ' "NULL" is returned so the comparison stays valid and matches no row.
+        Dim codigos As String() = New String(texto.Where(Function(c) (c >= "0"c AndAlso c <= "9"c) OrElse c = ";"c).ToArray()).Split({";"c}, StringSplitOptions.RemoveEmptyEntries)
+        If codigos.Length = 0 Then Return "NULL"
+        Return String.Join(";", codigos)
     End Function
 
 End Class
