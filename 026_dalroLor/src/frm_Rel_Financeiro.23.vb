@@ -91,6 +91,8 @@ Partial Public Class frm_Rel_Financeiro
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst_Validating, kSql)
                     kSql = String.Empty
 
+                    Try
+
                     If .RecordCount = 0 Then
 
                         Provider_Erro(frm_Principal.ErrorProvider, ed_Filial, "Nenhum Registro com este Código", ErrorIconAlignment.MiddleLeft)
@@ -106,20 +108,24 @@ Partial Public Class frm_Rel_Financeiro
 
                     Else
 
-                        lbl_Filial.Text = .Fields.Item("DS_FILIAL").Value
-
-                        Provider_Erro(frm_Principal.ErrorProvider, ed_Filial, "", ErrorIconAlignment.MiddleLeft)
-
                         ' The branch query above filters by Codigo_Empresa, but this rate lookup
                         ' filters by ed_Empresa.Text. Both must name the same company for the rate
                         ' to belong to the validated branch. If ed_Empresa is empty or not
                         ' numeric, Numero_Sql throws before the assignment, so the previous rate
-                        ' stays in place while the branch name has already been updated.
+                        ' and the previous branch name both stay in place.
                         txt_Pr_Juros.Text = Busca_Campo_Tabela("", "frm_Rel_Financeiro", "PR_JUROS_PADRAO", "TBL_FINANCEIRO_CONFIGURACOES", "(CD_EMPRESA = " & Numero_Sql(ed_Empresa.Text) & ") AND (CD_FILIAL = " & Numero_Sql(ed_Filial.Text) & ")", "", "")
+
+                        lbl_Filial.Text = .Fields.Item("DS_FILIAL").Value
+
+                        Provider_Erro(frm_Principal.ErrorProvider, ed_Filial, "", ErrorIconAlignment.MiddleLeft)
 
                     End If
 
-                    .Close()
+                    Finally
+
+                        Fechar_Recordset(Rst_Validating)
+
+                    End Try
 
                 End With
 
