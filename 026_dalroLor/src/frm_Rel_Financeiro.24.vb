@@ -6,7 +6,7 @@ Partial Public Class frm_Rel_Financeiro
     Private Sub txtDInicial5_Validating(sender As Object, e As CancelEventArgs) Handles txtDInicial5.Validating
 
         Try
-            If txtDInicial5.Text <> "" And txtDInicial5.Text = "" Then
+            If txtDInicial5.Text = "" And txtDFinal5.Text <> "" Then
                 Call Provider_Erro(frm_Principal.ErrorProvider, txtDInicial5, "A Data inicial é Obrigatória.", ErrorIconAlignment.MiddleLeft)
             Else
                 Call Provider_Erro(frm_Principal.ErrorProvider, txtDInicial5, "", ErrorIconAlignment.MiddleLeft)
