@@ -42,9 +42,9 @@ Partial Public Class frm_Rel_Financeiro
                 Provider_Erro(frm_Principal.ErrorProvider, txt_DtInicial, "Data Final inferior a Data Inicial.")
             End If
 
-            ' Only emptiness is checked here. The text is later passed to FormatStandardDateTime
+            ' The text must be a valid date, since it is later passed to FormatStandardDateTime
             ' and CDate.
-            If txtDataPosicao.Text = "" Then
+            If Not IsDate(txtDataPosicao.Text) Then
                 Provider_Erro(frm_Principal.ErrorProvider, txtDataPosicao, "Data Posição precisa ser informada.")
             End If
 
