@@ -312,7 +312,7 @@ Partial Public Class frm_Rel_Financeiro
         ' DELETE, since "IN ()" is not valid SQL.
         Dim idContasCorrenteInvalidas As String = String.Join(",", _financeiroRelatoriosRepositorio.BuscarContaCorrenteInvalida(ed_Empresa.Text, ed_Filial.Text))
         If Not String.IsNullOrEmpty(idContasCorrenteInvalidas) Then
-            RepositorioBaseEmpresarial.ObterInstancia.ExecutarComando($"DELETE FROM TMP_SALDO_CONTA_CORRENTE WHERE CD_CONTA_CORRENTE IN ({idContasCorrenteInvalidas})")
+            RepositorioBaseEmpresarial.ObterInstancia.ExecutarComando($"DELETE FROM TMP_SALDO_CONTA_CORRENTE WHERE (CD_USUARIO = {Codigo_Usuario}) AND CD_CONTA_CORRENTE IN ({idContasCorrenteInvalidas})")
         End If
     End Sub
 
