@@ -205,7 +205,7 @@ Partial Public Class frm_Rel_Financeiro
             If Trim(txt_Carteira_Parcela.Text) <> "" Then
 
                 sWhere_Carteira_Parcela = $" And (CD_CARTEIRA_PARCELA = {Replace(txt_Carteira_Parcela.Text, ";", " Or CD_CARTEIRA_PARCELA = ")})"
-                sWhere_Situacao_Parcela = $" And (CD_CARTEIRA_PARCELA = {Replace(txt_Carteira_Parcela.Text, ";", " Or CD_CARTEIRA_PARCELA = ")})"
+                sWhere_Situacao_Parcela = sWhere_Situacao_Parcela & $" And (CD_CARTEIRA_PARCELA = {Replace(txt_Carteira_Parcela.Text, ";", " Or CD_CARTEIRA_PARCELA = ")})"
 
             End If
 
