@@ -95,6 +95,7 @@ Partial Public Class frm_Rel_Financeiro
                     End If
 
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst, St_Str)
+                    Try
                     ' The SQL text is cleared once the recordset is open, because it is not needed
                     ' again.
                     St_Str = String.Empty
@@ -108,9 +109,11 @@ Partial Public Class frm_Rel_Financeiro
                         lbl_Conta_Corrente.Text = .Fields("DS_CONTA_CORRENTE").Value
                         Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Corrente, "", ErrorIconAlignment.MiddleLeft)
                     End If
+                    Finally
                     ' The recordset is closed before release so the connection is not left with an
                     ' open cursor.
-                    .Close()
+                    Fechar_Recordset(Rst)
+                    End Try
                 End With
                 Rst = Nothing
             Else
