@@ -213,9 +213,9 @@ Partial Public Class frm_Rel_Financeiro
                 rs.Close()
                 rs = Nothing
             Else
-                ' Unlike the other fields, this branch does not clear the error icon, so an
-                ' earlier "Nenhum Registro" mark stays visible.
+                ' As in the other fields, this branch clears the label and the error icon.
                 lbl_Servico.Text = ""
+                Call Provider_Erro(frm_Principal.ErrorProvider, txt_Servico, "", ErrorIconAlignment.MiddleLeft)
             End If
 
         Catch ex As Exception
@@ -353,7 +353,7 @@ Partial Public Class frm_Rel_Financeiro
                                             "SRE_FINANCEIRO_TITULOS_ARECEBER")
                 Case "Pagamentos"
                     Call Informacao_Tabelas(Me, "TMP_FINANCEIRO_RECEBIMENTOS", "SRE_FINANCEIRO_PAGAMENTOS_LANCAMENTOS_DIARIOS" & vbCrLf & vbTab &
-                                            "SRE_FINANCEIRO_PAGAMENTOS_TITULOS_ARECEBER ")
+                                            "SRE_FINANCEIRO_PAGAMENTOS_TITULOS_APAGAR ")
                 Case "Recebimentos"
                     Call Informacao_Tabelas(Me, "TMP_FINANCEIRO_RECEBIMENTOS", "SRE_FINANCEIRO_RECEBIMENTOS_LANCAMENTOS_DIARIOS" & vbCrLf & vbTab &
                                             "SRE_FINANCEIRO_RECEBIMENTOS_TITULOS_ARECEBER ")
@@ -397,10 +397,10 @@ Partial Public Class frm_Rel_Financeiro
         Try
             If txt_Pr_Juros.Text = txt_DescCampo Then Exit Sub
 
-            ' Text is compared with a number, so it is converted at runtime. Text that is not a
-            ' number throws and lands in Catch, which skips Formata_Campos. A value of zero or
-            ' below leaves any error icon already shown.
-            If txt_Pr_Juros.Text > 0 Then
+            ' Text is compared with a number, so it is converted at runtime. Empty text skips the
+            ' comparison. Other text that is not a number throws and lands in Catch, which skips
+            ' Formata_Campos. A value of zero or below leaves any error icon already shown.
+            If txt_Pr_Juros.Text <> "" AndAlso txt_Pr_Juros.Text > 0 Then
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_Pr_Juros, "", ErrorIconAlignment.MiddleLeft)
             End If
 
