@@ -333,6 +333,7 @@ Partial Public Class frm_Rel_Financeiro
                 End If
             End If
         End If
+        frmPesquisa.Dispose()
     End Function
 #End Region
 
