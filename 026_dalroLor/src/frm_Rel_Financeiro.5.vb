@@ -43,7 +43,7 @@ Partial Public Class frm_Rel_Financeiro
     ''' <summary>
     ''' Sets which filter controls are usable for the report chosen in cmb_Relatorio. Names are
     ''' matched by exact text, including accents. There is no Case Else, so an unlisted name leaves
-    ''' every control as the previous report left it.
+    ''' every control but the CME panel as the previous report left it.
     ''' </summary>
     Private Sub Configura_Layout_Combo_Relatorios()
         Try
@@ -51,6 +51,9 @@ Partial Public Class frm_Rel_Financeiro
             ' Runs for every report before the match. It needs at least two items in the combo, or
             ' it throws and the handler skips the whole Select.
             cmb_Transferencia_Cheques.SelectedIndex = 1
+
+            pnlCME.Visible = False
+            pnlCME.Enabled = False
 
             Select Case cmb_Relatorio.Text
 
@@ -209,8 +212,8 @@ Partial Public Class frm_Rel_Financeiro
                     cmb_Filtro_Fluxo_Caixa_Previsto.Enabled = False
                     lab_Filtro_Fluxo_Caixa_Previsto.Enabled = False
 
-                    ' The panel is only shown and enabled here. No case hides it again, so it
-                    ' stays visible after switching to another report.
+                    ' The panel is only shown and enabled here. It is hidden before the match, so
+                    ' other reports do not show it.
                     pnlCME.Visible = True
                     pnlCME.Enabled = True
 
