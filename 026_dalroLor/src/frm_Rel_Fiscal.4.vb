@@ -49,6 +49,11 @@ Partial Public Class frm_Rel_Fiscal
                 Exit Sub
             End If
 
+            If Not FiltroNumericoValido(ed_Filial.Text, ed_Empresa.Text, txt_Entidade.Text, txt_Carteira.Text, txt_FrPagto.Text, txt_Transportador.Text, txt_Vendedor.Text, txt_VendedorOrigem.Text, txt_TipoDoc.Text, txt_CME.Text, txt_Produto.Text, txt_Localizacao_Estoque_Cadastro.Text, txt_UF.Text, txt_SubGrupo.Text, txt_Grupo.Text, txt_SerieNF.Text, txt_Tipo_Embalagem.Text, txt_NrDocumento.Text, txt_Marca.Text, txtUnidadeProdutiva.Text, txt_Tipo_Acesso.Text, txt_Finalidade_Saida.Text, txt_Tecnico.Text, txt_Protocolo_ISP.Text) Then
+                MsgBox("Existem Filtros com valores inválidos. Informe apenas códigos numéricos separados por ';'.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                Exit Sub
+            End If
+
             Call Procedures.Loading_Inicia(False)
 
             Dim sWhere_Main As String = ""
@@ -139,9 +144,9 @@ Partial Public Class frm_Rel_Fiscal
             End If
 
             If Trim(txt_CFOP.Text) <> "" Then
-                sWhere_Main = sWhere_Main & " AND (DS_CFOP = '" & Replace(txt_CFOP.Text, ";", "' OR DS_CFOP = '") & "')"
-                sWhere_Pri = sWhere_Pri & " AND (DS_CFOP = '" & Replace(txt_CFOP.Text, ";", "' OR DS_CFOP = '") & "')"
-                sWhere_Out_Aux = sWhere_Out_Aux & " AND (DS_CFOP = '" & Replace(txt_CFOP.Text, ";", "' OR DS_CFOP = '") & "')"
+                sWhere_Main = sWhere_Main & " AND (DS_CFOP = '" & Replace(Replace(txt_CFOP.Text, "'", "''"), ";", "' OR DS_CFOP = '") & "')"
+                sWhere_Pri = sWhere_Pri & " AND (DS_CFOP = '" & Replace(Replace(txt_CFOP.Text, "'", "''"), ";", "' OR DS_CFOP = '") & "')"
+                sWhere_Out_Aux = sWhere_Out_Aux & " AND (DS_CFOP = '" & Replace(Replace(txt_CFOP.Text, "'", "''"), ";", "' OR DS_CFOP = '") & "')"
             End If
 
             If Trim(txt_UF.Text) <> "" Then
@@ -357,5 +362,17 @@ Partial Public Class frm_Rel_Fiscal
             Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
+
+    Private Function FiltroNumericoValido(ByVal ParamArray textos() As String) As Boolean
+        For Each texto As String In textos
+            If Trim(texto) = "" Then Continue For
+            For Each parte As String In texto.Split(";"c)
+                Dim p As String = Trim(parte)
+                If p.StartsWith("-") Then p = p.Substring(1)
+                If p = "" OrElse p Like "*[!0-9]*" Then Return False
+            Next
+        Next
+        Return True
+    End Function
 
 End Class
