@@ -386,8 +386,8 @@ Partial Public Class frm_Rel_Fiscal
         ' Only the current user's rows (CD_USUARIO) are updated, so other users' rows in the
         ' shared work table are untouched. Rows whose NR_DOCUMENTO has no issued note or no items
         ' fail the inner joins and keep their current NR_SELOS_IPI.
-        RepositorioBaseEmpresarial.ObterInstancia.ExecutarComando(String.Format("UPDATE TMP_REL_FISCAL
-                                                                   SET TMP_REL_FISCAL.NR_SELOS_IPI = NFITENS.NR_SELOS_IPI
+        RepositorioBaseEmpresarial.ObterInstancia.ExecutarComando(String.Format("UPDATE TMP
+                                                                   SET NR_SELOS_IPI = NFITENS.NR_SELOS_IPI
                                                                    FROM TMP_REL_FISCAL TMP
                                                                    JOIN TBL_NOTAS_EMITIDAS NF ON TMP.NR_DOCUMENTO = NF.NR_DOCUMENTO
                                                                    JOIN TBL_NOTAS_EMITIDAS_ITENS NFITENS ON NF.CD_NOTA = NFITENS.CD_NOTA
