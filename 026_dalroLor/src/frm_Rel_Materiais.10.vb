@@ -81,8 +81,8 @@ Partial Public Class frm_Rel_Materiais
             ' Only digits and semicolons are kept, and each ";" becomes a new OR term. For example
             ' "1;3" gives (CD_EMPRESA = 1 OR CD_EMPRESA = 3). The parentheses keep the OR terms
             ' inside the AND chain. The same pattern is repeated for the numeric filters below.
-            If Not String.IsNullOrWhiteSpace(Trim(ed_Empresa.Text)) Then
-                WHR_Filtrar = String.Format(" {0} AND (DBO.TBL_MATERIAIS_KARDEX_ESTOQUE.CD_EMPRESA = {1})", WHR_Filtrar, Replace(Regex.Replace(ed_Empresa.Text, "[^0-9;]", ""), ";", " OR DBO.TBL_MATERIAIS_KARDEX_ESTOQUE.CD_EMPRESA = "))
+            If Not String.IsNullOrWhiteSpace(Regex.Replace(ed_Empresa.Text, "[^0-9;]", "").Trim(";"c)) Then
+                WHR_Filtrar = String.Format(" {0} AND (DBO.TBL_MATERIAIS_KARDEX_ESTOQUE.CD_EMPRESA = {1})", WHR_Filtrar, Replace(Regex.Replace(ed_Empresa.Text, "[^0-9;]", "").Trim(";"c), ";", " OR DBO.TBL_MATERIAIS_KARDEX_ESTOQUE.CD_EMPRESA = "))
             End If
 
             If Not String.IsNullOrWhiteSpace(Trim(ed_Filial.Text)) Then
@@ -237,7 +237,7 @@ Partial Public Class frm_Rel_Materiais
                          "LEFT JOIN DBO.TBL_MATERIAIS_GRUPO ON DBO.TBL_MATERIAIS_GRUPO.CD_GRUPO = DBO.TBL_MATERIAIS_SUBGRUPO.CD_GRUPO " &
                          "LEFT JOIN TBL_MATERIAIS_KARDEX_ESTOQUE ON DBO.TBL_MATERIAIS.CD_MATERIAL = DBO.TBL_MATERIAIS_KARDEX_ESTOQUE.CD_MATERIAL " &
                          "LEFT JOIN DBO.TBL_EMPRESAS ON DBO.TBL_EMPRESAS.CD_EMPRESA = DBO.TBL_MATERIAIS_KARDEX_ESTOQUE.CD_EMPRESA " &
-                         "LEFT JOIN TBL_EMPRESAS_FILIAIS ON DBO.TBL_MATERIAIS_KARDEX_ESTOQUE.CD_FILIAL = DBO.TBL_EMPRESAS_FILIAIS.CD_FILIAL AND DBO.TBL_MATERIAIS_KARDEX_ESTOQUE.CD_FILIAL = DBO.TBL_EMPRESAS_FILIAIS.CD_FILIAL " &
+                         "LEFT JOIN TBL_EMPRESAS_FILIAIS ON DBO.TBL_MATERIAIS_KARDEX_ESTOQUE.CD_FILIAL = DBO.TBL_EMPRESAS_FILIAIS.CD_FILIAL AND DBO.TBL_MATERIAIS_KARDEX_ESTOQUE.CD_EMPRESA = DBO.TBL_EMPRESAS_FILIAIS.CD_EMPRESA " &
                          "LEFT JOIN DBO.TBL_MATERIAIS_ESTOQUE ON DBO.TBL_MATERIAIS_KARDEX_ESTOQUE.CD_MATERIAL = DBO.TBL_MATERIAIS_ESTOQUE.CD_MATERIAL And DBO.TBL_MATERIAIS_ESTOQUE.CD_EMPRESA = DBO.TBL_EMPRESAS.CD_EMPRESA And DBO.TBL_MATERIAIS_ESTOQUE.CD_FILIAL = DBO.TBL_EMPRESAS_FILIAIS.CD_FILIAL " &
                          "WHERE DBO.TBL_MATERIAIS_KARDEX_ESTOQUE.DT_LANCAMENTO IN " &
                          "(SELECT MAX(DBO.TBL_MATERIAIS_KARDEX_ESTOQUE.DT_LANCAMENTO) " &
