@@ -7,6 +7,7 @@ Partial Public Class frm_Rel_Materiais
     Inherits System.Windows.Forms.Form
 
     Private Sub Estoque_Movimentacao_Kardex_TRR()
+        Dim rs As Recordset = Nothing
         Try
             frm_Principal.st_Status.Text = "Aguarde... Definindo Filtros."
             ' DoEvents lets the status bar repaint while the long queries run on the UI thread. It
@@ -40,10 +41,10 @@ Partial Public Class frm_Rel_Materiais
             ' than 00:00 on the final day falls outside the range.
             Filtro = Filtro + " AND (DT_LANCAMENTO BETWEEN " + "CONVERT(DATETIME, '" + Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") + "', 102)" +
                               " AND " + "CONVERT(DATETIME, '" + Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") + "', 102))"
-            ' Company and branch are filtered only when the whole text is numeric. A list such as
-            ' 1;2 fails IsNumeric, and then no company or branch condition is added at all.
-            If IsNumeric(ed_Empresa.Text) Then Filtro = Filtro + " AND " + Monta_Filtro_Codigos("CD_EMPRESA", ed_Empresa.Text)
-            If IsNumeric(ed_Filial.Text) Then Filtro = Filtro + " AND " + Monta_Filtro_Codigos("CD_FILIAL", ed_Filial.Text)
+            ' Company and branch are filtered whenever the text is filled. A list such as 1;2
+            ' becomes one OR group for each field.
+            If Trim(ed_Empresa.Text) <> "" Then Filtro = Filtro + " AND " + Monta_Filtro_Codigos("CD_EMPRESA", ed_Empresa.Text)
+            If Trim(ed_Filial.Text) <> "" Then Filtro = Filtro + " AND " + Monta_Filtro_Codigos("CD_FILIAL", ed_Filial.Text)
             ' Monta_Filtro_Codigos throws on any part that isn't an integer. The exception reaches
             ' the Catch before the DELETE below runs, so this user's earlier TMP_KARDEX rows are
             ' left as they were.
@@ -66,7 +67,7 @@ Partial Public Class frm_Rel_Materiais
             ' run would be counted again.
             CnBanco.Execute("DELETE FROM DBO.TMP_KARDEX WHERE (CD_USUARIO = " & Codigo_Usuario & ")")
 
-            Dim rs As New Recordset With {.ActiveConnection = CnBanco, .CursorLocation = CursorLocationEnum.adUseClient}
+            rs = New Recordset With {.ActiveConnection = CnBanco, .CursorLocation = CursorLocationEnum.adUseClient}
             Dim SQL As String
             Select Case cmb_Layout.Text
                 Case "Entradas"
@@ -258,7 +259,9 @@ Partial Public Class frm_Rel_Materiais
 
                 frm_Principal.st_Status.Text = "Pronto."
             End If
-        Catch ex As Exception : Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
+        Catch ex As Exception
+            Fechar_Recordset(rs)
+            Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
 
