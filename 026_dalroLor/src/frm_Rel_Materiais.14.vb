@@ -166,7 +166,7 @@ Partial Public Class frm_Rel_Materiais
             If (cmb_Exibir_Produtos_Sem_Estoque.SelectedIndex = 1) Then
                 frm_Principal.st_Status.Text = "Aguarde... Verificando Estoque."
                 Application.DoEvents()
-                CnBanco.Execute("DELETE FROM DBO.TMP_MATERIAIS_HISTORICO_MARKUP WHERE CD_MATERIAL IN (SELECT CD_MATERIAL FROM DBO.TBL_MATERIAIS_ESTOQUE WHERE CD_FILIAL = " & (Codigo_Filial) & " AND CD_EMPRESA = " & (Codigo_Empresa) & " AND NR_ESTOQUE_DISPONIVEL <= 0)")
+                CnBanco.Execute("DELETE FROM DBO.TMP_MATERIAIS_HISTORICO_MARKUP WHERE (CD_USUARIO = " & (Codigo_Usuario) & ") AND CD_MATERIAL IN (SELECT CD_MATERIAL FROM DBO.TBL_MATERIAIS_ESTOQUE WHERE CD_FILIAL = " & (Codigo_Filial) & " AND CD_EMPRESA = " & (Codigo_Empresa) & " AND NR_ESTOQUE_DISPONIVEL <= 0)")
             End If
             'FIM PROCESSAMENTO
             Filtro_Relatorio = String.Empty
@@ -224,12 +224,12 @@ Partial Public Class frm_Rel_Materiais
                     Filtro_Relatorio += " AND (DT_ENTREGA BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End Select
             'FILTRO PELA EMPRESA
-            If IsNumeric(ed_Empresa.Text) Then
-                Filtro_Relatorio = Filtro_Relatorio & " AND (CD_EMPRESA = " & Replace(ed_Empresa.Text, ";", " OR CD_EMPRESA = ") & ")"
+            If Trim(ed_Empresa.Text) <> ("") Then
+                Filtro_Relatorio = Filtro_Relatorio & " AND " & MontarFiltroCodigos("CD_EMPRESA", ed_Empresa.Text)
             End If
             'FILTRO PELA FILIAL
-            If IsNumeric(ed_Filial.Text) Then
-                Filtro_Relatorio = Filtro_Relatorio & " AND (CD_FILIAL = " & Replace(ed_Filial.Text, ";", " OR CD_FILIAL = ") & ")"
+            If Trim(ed_Filial.Text) <> ("") Then
+                Filtro_Relatorio = Filtro_Relatorio & " AND " & MontarFiltroCodigos("CD_FILIAL", ed_Filial.Text)
             End If
             'FILTRO PELO CLIENTE
             If Trim(txt_Entidade.Text) <> ("") Then
