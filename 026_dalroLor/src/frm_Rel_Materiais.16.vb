@@ -40,12 +40,12 @@ Partial Public Class frm_Rel_Materiais
             ' rewritten as yyyy-MM-dd, so the SQL text does not depend on that locale. BETWEEN
             ' includes both ends.
             SQl = SQl & " AND (DT_LANCAMENTO BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
-            If IsNumeric(ed_Empresa.Text) Then
-                ' The company filter is added only when the text passes IsNumeric. A ';' in the
+            If Array.TrueForAll(ed_Empresa.Text.Split(";"c), Function(s As String) IsNumeric(s)) Then
+                ' The company filter is added only when every ';'-separated part passes IsNumeric. A ';' in the
                 ' text is turned into OR alternatives.
                 SQl = SQl & " AND (CD_EMPRESA = " & Replace(ed_Empresa.Text, ";", " OR CD_EMPRESA = ") & ")"
             End If
-            If IsNumeric(ed_Filial.Text) Then
+            If Array.TrueForAll(ed_Filial.Text.Split(";"c), Function(s As String) IsNumeric(s)) Then
                 SQl = SQl & " AND (CD_FILIAL = " & Replace(ed_Filial.Text, ";", " OR CD_FILIAL = ") & ")"
             End If
             If Trim(txt_Entidade.Text) <> "" Then
