@@ -132,42 +132,56 @@ Partial Public Class frm_Rel_Materiais
 
             frm_Principal.st_Status.Text = "Aguarde... Atualizando Status Séries Saídas - Outras Notas."
             System.Windows.Forms.Application.DoEvents()
-            ' The exit flag is set by matching DS_NR_SERIE alone. Any row with that serial is
-            ' affected, whatever its CD_LANCAMENTO, origin or CD_USUARIO.
+            ' The exit flag is set by matching DS_NR_SERIE within this user's rows. Any of them
+            ' with that serial is affected, whatever its CD_LANCAMENTO or origin.
             CnBanco.Execute(
                 String.Format(
-                    "UPDATE DBO.TMP_MATERIAIS_ESTOQUE_NUMEROS_SERIE SET X_SAIU = 1 WHERE DS_NR_SERIE IN (SELECT DS_NR_SERIE FROM DBO.SEL_CONSULTA_ESTOQUE_SERIES_NOTAS_EMITIDAS_SAIDAS WHERE {0} AND (CD_STATUS = 2) AND DT_HORA_LCTO <= '{1} 23:59:00')",
+                    "UPDATE DBO.TMP_MATERIAIS_ESTOQUE_NUMEROS_SERIE SET X_SAIU = 1 WHERE CD_USUARIO = {2} AND DS_NR_SERIE IN (SELECT DS_NR_SERIE FROM DBO.SEL_CONSULTA_ESTOQUE_SERIES_NOTAS_EMITIDAS_SAIDAS WHERE {0} AND (CD_STATUS = 2) AND DT_HORA_LCTO <= '{1} 23:59:00')",
                     Filtro,
-                    Dt_Final))
+                    Dt_Final,
+                    Codigo_Usuario))
 
             frm_Principal.st_Status.Text = "Aguarde... Atualizando Status Saídas - Notas Venda."
             System.Windows.Forms.Application.DoEvents()
             CnBanco.Execute(
                 String.Format(
-                    "UPDATE DBO.TMP_MATERIAIS_ESTOQUE_NUMEROS_SERIE SET X_SAIU = 1 WHERE DS_NR_SERIE IN (SELECT DS_NR_SERIE FROM DBO.SEL_CONSULTA_ESTOQUE_SERIES_NOTAS_FATURAMENTO WHERE {0} AND (CD_STATUS = 2) AND DT_HORA_LCTO <= '{1} 23:59:00')",
+                    "UPDATE DBO.TMP_MATERIAIS_ESTOQUE_NUMEROS_SERIE SET X_SAIU = 1 WHERE CD_USUARIO = {2} AND DS_NR_SERIE IN (SELECT DS_NR_SERIE FROM DBO.SEL_CONSULTA_ESTOQUE_SERIES_NOTAS_FATURAMENTO WHERE {0} AND (CD_STATUS = 2) AND DT_HORA_LCTO <= '{1} 23:59:00')",
                     Filtro,
-                    Dt_Final))
+                    Dt_Final,
+                    Codigo_Usuario))
 
             frm_Principal.st_Status.Text = "Aguarde... Atualizando Status Saídas - OP Consumo."
             System.Windows.Forms.Application.DoEvents()
-            ' Only these three views set X_SAIU = 1. A serial that appears only in the requisition
-            ' or produced-product views is not marked by these updates.
+            ' Only these four views set X_SAIU = 1, requisitions only when they are exits
+            ' (X_ENTRADA = 0). A serial that appears only in the produced-product view is not
+            ' marked by these updates.
             CnBanco.Execute(
                 String.Format(
-                    "UPDATE DBO.TMP_MATERIAIS_ESTOQUE_NUMEROS_SERIE SET X_SAIU = 1 WHERE DS_NR_SERIE IN (SELECT DS_NR_SERIE FROM DBO.SEL_CONSULTA_ESTOQUE_SERIES_ORDEM_PRODUCAO WHERE {0} AND (CD_STATUS = 2) AND DT_HORA_LCTO <= '{1} 23:59:00')",
+                    "UPDATE DBO.TMP_MATERIAIS_ESTOQUE_NUMEROS_SERIE SET X_SAIU = 1 WHERE CD_USUARIO = {2} AND DS_NR_SERIE IN (SELECT DS_NR_SERIE FROM DBO.SEL_CONSULTA_ESTOQUE_SERIES_ORDEM_PRODUCAO WHERE {0} AND (CD_STATUS = 2) AND DT_HORA_LCTO <= '{1} 23:59:00')",
                     Filtro,
-                    Dt_Final))
+                    Dt_Final,
+                    Codigo_Usuario))
+
+            frm_Principal.st_Status.Text = "Aguarde... Atualizando Status Saídas - Requisições."
+            System.Windows.Forms.Application.DoEvents()
+            CnBanco.Execute(
+                String.Format(
+                    "UPDATE DBO.TMP_MATERIAIS_ESTOQUE_NUMEROS_SERIE SET X_SAIU = 1 WHERE CD_USUARIO = {2} AND DS_NR_SERIE IN (SELECT DS_NR_SERIE FROM DBO.SEL_CONSULTA_ESTOQUE_SERIES_REQUISICAO WHERE {0} AND (CD_STATUS = 2) AND (X_ENTRADA = 0) AND DT_HORA_LCTO <= '{1} 23:59:00')",
+                    Filtro,
+                    Dt_Final,
+                    Codigo_Usuario))
 
             frm_Principal.st_Status.Text = "Aguarde... Atualizando Status Séries Entradas - Outras Notas."
             System.Windows.Forms.Application.DoEvents()
-            ' This reset must run after the three exit updates. A serial that also appears in
+            ' This reset must run after the four exit updates. A serial that also appears in
             ' NOTAS_EMITIDAS goes back to in stock even if an exit view marked it. Moving this
             ' step earlier would let the exits win.
             CnBanco.Execute(
                 String.Format(
-                    "UPDATE DBO.TMP_MATERIAIS_ESTOQUE_NUMEROS_SERIE SET X_SAIU = 0 WHERE DS_NR_SERIE IN (SELECT DS_NR_SERIE FROM DBO.SEL_CONSULTA_ESTOQUE_SERIES_NOTAS_EMITIDAS WHERE {0} AND (CD_STATUS = 2) AND DT_HORA_LCTO <= '{1} 23:59:00')",
+                    "UPDATE DBO.TMP_MATERIAIS_ESTOQUE_NUMEROS_SERIE SET X_SAIU = 0 WHERE CD_USUARIO = {2} AND DS_NR_SERIE IN (SELECT DS_NR_SERIE FROM DBO.SEL_CONSULTA_ESTOQUE_SERIES_NOTAS_EMITIDAS WHERE {0} AND (CD_STATUS = 2) AND DT_HORA_LCTO <= '{1} 23:59:00')",
                     Filtro,
-                    Dt_Final))
+                    Dt_Final,
+                    Codigo_Usuario))
 
             frm_Principal.st_Status.Text = "Aguarde... Atualizando Dados Relatório."
             System.Windows.Forms.Application.DoEvents()
