@@ -83,7 +83,7 @@ Partial Public Class frm_Rel_Materiais
 
             ' Non-numeric text, including empty, clears the label and the error without a query,
             ' so leaving the field blank is allowed.
-            If IsNumeric(txt_SubGrupo.Text) Then
+            If Long.TryParse(txt_SubGrupo.Text, Nothing) Then
 
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando SubGrupo."
                 ' DoEvents lets the status text paint before the query blocks the UI thread. It
@@ -105,6 +105,7 @@ Partial Public Class frm_Rel_Materiais
                            "WHERE CD_SUBGRUPO = " & txt_SubGrupo.Text & _
                            " AND (X_ATIVO = 1)"
 
+                    Try
                     Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst_TBL_MATERIAIS_SUBGRUPO, sSql)
 
                     sSql = String.Empty
@@ -124,6 +125,10 @@ Partial Public Class frm_Rel_Materiais
                     End If
 
                     .Close()
+
+                    Finally
+                        Fechar_Recordset(Rst_TBL_MATERIAIS_SUBGRUPO)
+                    End Try
 
                     Rst_TBL_MATERIAIS_SUBGRUPO = Nothing
 
