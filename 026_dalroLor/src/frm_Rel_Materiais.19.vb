@@ -319,7 +319,7 @@ Partial Public Class frm_Rel_Materiais
 
     ''' <summary>
     ''' Same lookup pattern against TBL_CME, again with no active-flag filter. Non-numeric text
-    ''' clears only the label.
+    ''' clears the label and the error.
     ''' </summary>
     Private Sub txt_CME_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_CME.Validating
         Try
@@ -354,6 +354,7 @@ Partial Public Class frm_Rel_Materiais
                 End With
             Else
                 lbl_CME.Text = ""
+                Provider_Erro(frm_Principal.ErrorProvider, txt_CME, "", ErrorIconAlignment.MiddleLeft)
             End If
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name(), Me.Name, Nothing)
