@@ -38,6 +38,7 @@ Partial Public Class frm_Rel_Materiais
                                                   "VL_VENDA " +
                                                   "FROM DBO.TBL_MATERIAIS " +
                                                   "WHERE X_SERVICO = 1 AND CD_MATERIAL = " & txt_Servico.Text)
+                        Try
                         Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Name,
                                         0, rs, Consulta)
                         Consulta = String.Empty
@@ -54,7 +55,9 @@ Partial Public Class frm_Rel_Materiais
                             lbl_Servico.Text = !DS_SERVICO.Value
                             Provider_Erro(frm_Principal.ErrorProvider, txt_Servico, "", ErrorIconAlignment.MiddleLeft)
                         End If
-                        .Close()
+                        Finally
+                            Fechar_Recordset(rs)
+                        End Try
                     End With
                     rs = Nothing
                 Else
@@ -157,6 +160,7 @@ Partial Public Class frm_Rel_Materiais
                                               "DS_STATUS " +
                                               "FROM DBO.TBL_STATUS " +
                                               "WHERE CD_STATUS = " & txt_Status.Text)
+                    Try
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Name,
                                     0, rs, Consulta)
                     Consulta = String.Empty
@@ -170,7 +174,9 @@ Partial Public Class frm_Rel_Materiais
                         lbl_Status.Text = !DS_STATUS.Value
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Status, "", ErrorIconAlignment.MiddleLeft)
                     End If
-                    .Close()
+                    Finally
+                        Fechar_Recordset(rs)
+                    End Try
                 End With
                 rs = Nothing
             Else
@@ -285,6 +291,7 @@ Partial Public Class frm_Rel_Materiais
                                                   "DS_LOCALIZACAO " +
                                                   "FROM DBO.TBL_MATERIAIS_LOCALIZACAO_ESTOQUE " +
                                                   "WHERE CD_LOCALIZACAO = " & txt_Localizacao_Estoque_Cadastro.Text)
+                        Try
                         Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Name,
                                         0, rs, Consulta)
                         Consulta = String.Empty
@@ -296,7 +303,9 @@ Partial Public Class frm_Rel_Materiais
                             lbl_Localizacao_Estoque_Cadastro.Text = !DS_LOCALIZACAO.Value
                             Provider_Erro(frm_Principal.ErrorProvider, txt_Localizacao_Estoque_Cadastro, "", ErrorIconAlignment.MiddleLeft)
                         End If
-                        .Close()
+                        Finally
+                            Fechar_Recordset(rs)
+                        End Try
                     End With
                     rs = Nothing
                 Else
@@ -377,6 +386,7 @@ Partial Public Class frm_Rel_Materiais
                         ' The code is wrapped in quotes, so CD_TIPOITEM is compared as text here,
                         ' while the other lookups compare a bare number.
                         Dim Consulta As String = "SELECT DS_TIPOITEM FROM DBO.TBL_MATERIAIS_TIPO_ITEM WHERE CD_TIPOITEM = '" & txt_Tipo_Item.Text & "'"
+                        Try
                         Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Name,
                                         0, rs, Consulta)
                         Consulta = String.Empty
@@ -388,7 +398,9 @@ Partial Public Class frm_Rel_Materiais
                             lbl_Tipo_Item.Text = !DS_TIPOITEM.Value
                             Provider_Erro(frm_Principal.ErrorProvider, txt_Tipo_Item, "", ErrorIconAlignment.MiddleLeft)
                         End If
-                        .Close()
+                        Finally
+                            Fechar_Recordset(rs)
+                        End Try
                     End With
                     rs = Nothing
                 Else
@@ -465,6 +477,7 @@ Partial Public Class frm_Rel_Materiais
                         ' Only active price tables (X_ATIVO = 1) are accepted. An inactive code
                         ' gets the same "no record" error as a code that does not exist.
                         Dim Consulta As String = "SELECT DS_TABELA_PRECO FROM DBO.TBL_TABELA_PRECOS WHERE CD_TABELA_PRECO = " & txt_Tabela_Preco.Text & " AND X_ATIVO = 1 "
+                        Try
                         Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Name,
                                         0, rs, Consulta)
                         Consulta = String.Empty
@@ -476,7 +489,9 @@ Partial Public Class frm_Rel_Materiais
                             lbl_Tabela_Preco.Text = !DS_TABELA_PRECO.Value
                             Provider_Erro(frm_Principal.ErrorProvider, txt_Tabela_Preco, "", ErrorIconAlignment.MiddleLeft)
                         End If
-                        .Close()
+                        Finally
+                            Fechar_Recordset(rs)
+                        End Try
                     End With
                     rs = Nothing
                 Else
@@ -554,6 +569,7 @@ Partial Public Class frm_Rel_Materiais
                                                   "DS_TIPO " +
                                                   "FROM DBO.TBL_MATERIAIS_TIPOS " +
                                                   "WHERE CD_TIPO = " & txt_Tipo.Text)
+                        Try
                         Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Name,
                                         0, rs, Consulta)
                         Consulta = String.Empty
@@ -565,7 +581,9 @@ Partial Public Class frm_Rel_Materiais
                             lbl_Tipo.Text = !DS_TIPO.Value
                             Provider_Erro(frm_Principal.ErrorProvider, txt_Tipo, "", ErrorIconAlignment.MiddleLeft)
                         End If
-                        .Close()
+                        Finally
+                            Fechar_Recordset(rs)
+                        End Try
                     End With
                     rs = Nothing
                 Else
