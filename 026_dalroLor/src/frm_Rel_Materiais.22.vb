@@ -134,8 +134,8 @@ Partial Public Class frm_Rel_Materiais
                     Comando = "SELECT DS_OBRA FROM DBO.TBL_OBRAS WHERE CD_OBRA = " & txt_Obra.Text
 
                     ' The open is repeated for as long as Get_DeadLock returns True for the error.
-                    ' When it returns False the loop ends and the recordset may never have been
-                    ' opened.
+                    ' When it returns False the validation is cancelled and the handler ends
+                    ' without reading the recordset.
                     Do
                         Try
                             ' Under a client-side cursor ADO opens a static cursor, whatever
@@ -144,7 +144,8 @@ Partial Public Class frm_Rel_Materiais
                             Exit Do
                         Catch ex As Exception
                             If Get_DeadLock(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, (ex.Message & vbNewLine & "Comando: " & Comando)) = False Then
-                                Exit Do
+                                e.Cancel = True
+                                Exit Sub
                             End If
                         End Try
                     Loop
