@@ -559,9 +559,9 @@ Partial Public Class frm_Rel_Materiais
             ' > 0)".
             Call str.Append($" AND (NR_ENTRADA > 0 OR NR_SAIDA > 0)")
         ElseIf (contagem(1) = 1) Then
-            Call str.Append($" AND (NR_ENTRADA > 0)")
+            Call str.Append($" AND (CD_ORIGEM <> 100 OR NR_ENTRADA > 0)")
         ElseIf (contagem(2) = 1) Then
-            Call str.Append($" AND (NR_SAIDA > 0)")
+            Call str.Append($" AND (CD_ORIGEM <> 100 OR NR_SAIDA > 0)")
         End If
 
         Return str.ToString
