@@ -39,16 +39,16 @@ Partial Public Class frm_Rel_Materiais
         Dim whereSaldoAnterior As New StringBuilder
         Dim wherePeriodoFiltrado As New StringBuilder
 
-        ' The company filter is added only when the whole text passes IsNumeric; otherwise no
-        ' company restriction is applied at any level.
-        If IsNumeric(ed_Empresa.Text) Then
+        ' The company filter is added only when every ';'-separated piece passes IsNumeric;
+        ' otherwise no company restriction is applied at any level.
+        If ed_Empresa.Text.Split(";"c).All(Function(x) IsNumeric(x)) Then
             ' The OR list is wrapped in parentheses so it stays inside the surrounding AND chain.
             where.Append(String.Format(" AND (CONTROLE_ENTREGAS.CD_EMPRESA = {0})", ed_Empresa.Text.Replace(";", " OR CONTROLE_ENTREGAS.CD_EMPRESA = ")))
             whereSaldoAnterior.Append(String.Format(" AND (CONTROLE_ENTREGAS_ANTERIORES.CD_EMPRESA = {0})", ed_Empresa.Text.Replace(";", " OR CONTROLE_ENTREGAS_ANTERIORES.CD_EMPRESA = ")))
             wherePeriodoFiltrado.Append(String.Format(" AND (CONTROLE_ENTREGAS_PERIODO_FILTRADO.CD_EMPRESA = {0})", ed_Empresa.Text.Replace(";", " OR CONTROLE_ENTREGAS_PERIODO_FILTRADO.CD_EMPRESA = ")))
         End If
 
-        If IsNumeric(ed_Filial.Text) Then
+        If ed_Filial.Text.Split(";"c).All(Function(x) IsNumeric(x)) Then
             where.Append(String.Format(" AND (CONTROLE_ENTREGAS.CD_FILIAL = {0})", ed_Filial.Text.Replace(";", " OR CONTROLE_ENTREGAS.CD_FILIAL = ")))
             whereSaldoAnterior.Append(String.Format(" AND (CONTROLE_ENTREGAS_ANTERIORES.CD_FILIAL = {0})", ed_Filial.Text.Replace(";", " OR CONTROLE_ENTREGAS_ANTERIORES.CD_FILIAL = ")))
             wherePeriodoFiltrado.Append(String.Format(" AND (CONTROLE_ENTREGAS_PERIODO_FILTRADO.CD_FILIAL = {0})", ed_Filial.Text.Replace(";", " OR CONTROLE_ENTREGAS_PERIODO_FILTRADO.CD_FILIAL = ")))
@@ -78,9 +78,9 @@ Partial Public Class frm_Rel_Materiais
 
         ' Seller and CME codes are combined with AND into one condition. It matches either a
         ' billing invoice directly or another note whose header imported that billing invoice.
-        If Not txt_Vendedor.Text.Trim.Equals("") OrElse Not txt_CME.Text.Trim.Equals("") Then
-            Dim texto_vendedores = If(txt_Vendedor.Text.Trim.Equals(""), Nothing, String.Join(", ", ObterCodigos(txt_Vendedor.Text)))
-            Dim texto_cmes = If(txt_CME.Text.Trim.Equals(""), Nothing, String.Join(", ", ObterCodigos(txt_CME.Text)))
+        If ObterCodigos(txt_Vendedor.Text).Length > 0 OrElse ObterCodigos(txt_CME.Text).Length > 0 Then
+            Dim texto_vendedores = If(ObterCodigos(txt_Vendedor.Text).Length = 0, Nothing, String.Join(", ", ObterCodigos(txt_Vendedor.Text)))
+            Dim texto_cmes = If(ObterCodigos(txt_CME.Text).Length = 0, Nothing, String.Join(", ", ObterCodigos(txt_CME.Text)))
 
             Dim filtro_vendedores As String = If(texto_vendedores IsNot Nothing, String.Format(" TBL_NOTAS_FATURAMENTO_ITENS.CD_VENDEDOR IN ({0})", texto_vendedores), "")
             Dim filtro_cme As String = If(texto_cmes IsNot Nothing, String.Format(" TBL_NOTAS_FATURAMENTO_ITENS.CD_CME IN ({0})", texto_cmes), "")
@@ -286,11 +286,11 @@ Partial Public Class frm_Rel_Materiais
     End Function
 
     ''' <summary>
-    ''' Only text that is exactly empty skips the filter. Codes are joined with commas for IN, for
+    ''' Text that holds no codes skips the filter. Codes are joined with commas for IN, for
     ''' example "4;9" gives "CD_GRUPO in(4,9)".
     ''' </summary>
     Private Function RetornarFiltroIn(campo As TextBox, campoTabela As String) As String
-        If campo.Text = "" Then Return ""
+        If ObterCodigos(campo.Text).Length = 0 Then Return ""
 
         Return $"{campoTabela} in({String.Join(",", ObterCodigos(campo.Text))})"
     End Function
