@@ -327,7 +327,7 @@ Partial Public Class frm_Rel_Materiais
                             Centra_Relatorio("rel_Controle_Entrega_Extrato.lay", Me.Text, "CONTROLE DE ENTREGAS - EXTRATO", Nothing, "", 0)
 
                         Case "Saldos"
-                            Centra_Relatorio("rel_Controle_Entrega_Saldo.lay", Me.Text, "CONTROLE DE ENTREGAS - EXTRATO", Nothing, "", 0)
+                            Centra_Relatorio("rel_Controle_Entrega_Saldo.lay", Me.Text, "CONTROLE DE ENTREGAS - SALDOS", Nothing, "", 0)
                     End Select
 
                 Case "Cadastros"
