@@ -13,8 +13,9 @@ Partial Public Class frm_Rel_Materiais
 
         Try
 
-            ' Matches the exact displayed text. Text that matches no case changes nothing, and the
-            ' layout is not reset.
+            ' Matches the exact displayed text. Text that matches no case only drops the
+            ' "Dias sem Movimento" filter entry, and the layout is not reset.
+            cmb_Data_Filtrar.Items.Remove("Dias sem Movimento")
             Select Case cmb_Relatorio.Text
                 'Transferências
                 Case "Transferências"
@@ -54,8 +55,8 @@ Partial Public Class frm_Rel_Materiais
                     cmb_VlInventario.Visible = False
                     pnl_ProdutoConsumo.Visible = False
 
-                    ' Adds the entry each time this report is chosen. Nothing here removes it, so
-                    ' choosing it again adds another copy.
+                    ' Adds the entry each time this report is chosen. It is removed above before
+                    ' every selection, so only one copy is kept.
                     cmb_Data_Filtrar.Items.Add("Dias sem Movimento")
 
                 'Inventário
