@@ -192,9 +192,9 @@ Partial Public Class frm_Rel_Materiais
             Filtro = "{SEL_MATERIAIS_AGROTOXICOS.CD_MATERIAL} > 0"
 
             If Trim(txt_Produto.Text) <> "" Then
-                ' The product text is used as typed, without Lista_Codigos, so each ";" piece must
-                ' already be a valid number for the formula to parse.
-                Filtro = Filtro & " AND ({SEL_MATERIAIS_AGROTOXICOS.CD_MATERIAL} = " & Replace(txt_Produto.Text, ";", " OR {SEL_MATERIAIS_AGROTOXICOS.CD_MATERIAL} = ") & ")"
+                ' The product text goes through Lista_Codigos, so each ";" piece reaches the
+                ' formula as a number.
+                Filtro = Filtro & " AND ({SEL_MATERIAIS_AGROTOXICOS.CD_MATERIAL} = " & Replace(Lista_Codigos(txt_Produto.Text), ";", " OR {SEL_MATERIAIS_AGROTOXICOS.CD_MATERIAL} = ") & ")"
             End If
 
             ' A list such as "3;5" fails IsNumeric, so group, subgroup, brand and classification
