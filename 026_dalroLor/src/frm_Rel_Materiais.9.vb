@@ -4,14 +4,19 @@ Partial Public Class frm_Rel_Materiais
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Turns each ";"-separated entry that is not numeric into NULL, so a typed list cannot break
-    ''' the numeric SQL comparison. Example: "1;abc;;3" gives "1;NULL;NULL;3". An "= NULL" test is
-    ''' never true, so those entries match no row.
+    ''' Turns each ";"-separated entry that is not a whole number into NULL, so a typed list cannot
+    ''' break the numeric SQL comparison. Example: "1;abc;;3" gives "1;NULL;NULL;3". An "= NULL"
+    ''' test is never true, so those entries match no row.
     ''' </summary>
     Private Function Lista_Numerica(ByVal v_Texto As String) As String
         Dim v_Partes() As String = Split(v_Texto, ";")
         For v_I As Integer = 0 To UBound(v_Partes)
-            If Not IsNumeric(v_Partes(v_I)) Then v_Partes(v_I) = "NULL"
+            Dim v_Valor As Long
+            If Long.TryParse(v_Partes(v_I), Globalization.NumberStyles.Integer, Globalization.CultureInfo.InvariantCulture, v_Valor) Then
+                v_Partes(v_I) = v_Valor.ToString(Globalization.CultureInfo.InvariantCulture)
+            Else
+                v_Partes(v_I) = "NULL"
+            End If
         Next
         Return Join(v_Partes, ";")
     End Function
