@@ -49,8 +49,8 @@ Partial Public Class frm_Rel_Materiais_Estoque_Geral_Compras_Faturamento
             Ds_Formula_Relatorio = "{TMP_MATERIAIS_ESTOQUE_COMPRAS_FATURAMENTO.CD_USUARIO} = " & Codigo_Usuario
 
             ' The layout file comes from the Formulario row whose DescricaoNomeForm matches this
-            ' form's name. An empty name falls back to the default layout below.
-            Dim nomeRelatorio As String = _contexto.BuscarTodosRegistros(Of Formulario)(Function(x) x.DescricaoNomeForm = Me.Name).FirstOrDefault().DescricaoNomeRelatorio
+            ' form's name. A missing row or an empty name falls back to the default layout below.
+            Dim nomeRelatorio As String = _contexto.BuscarTodosRegistros(Of Formulario)(Function(x) x.DescricaoNomeForm = Me.Name).Select(Function(x) x.DescricaoNomeRelatorio).FirstOrDefault()
 
             If String.IsNullOrEmpty(nomeRelatorio) Then
                 nomeRelatorio = "rel_Estoque_Geral_Compra_Faturamento.lay"
