@@ -401,7 +401,12 @@ Partial Public Class frm_Rel_Materiais_Estoque_Geral_Compras_Faturamento
                 ' Text that is not a number and not a ';' list is treated as a search term and
                 ' opens the material search window.
                 frm_Nome = Mid(Me.Name, 1, 17)
+                codigos_Pesquisados = ""
+                Codigo_Pesquisado = 0
                 Centra_Pesquisa(frm_PesqMateriais, "frm_Materiais", False, False)
+
+                txt_Produto.Text = If(String.IsNullOrEmpty(codigos_Pesquisados), If(Codigo_Pesquisado = 0, txt_Produto.Text, Codigo_Pesquisado), codigos_Pesquisados)
+                BuscarNome(txt_Produto, lbl_Produto, "TBL_MATERIAIS", "CD_MATERIAL", "DS_MATERIAL", "", "")
 
                 ' If the field still holds neither a code nor a list after the search window
                 ' closes, it is cleared instead of being left as an unmatched term.
