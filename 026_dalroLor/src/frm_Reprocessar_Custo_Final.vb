@@ -244,6 +244,7 @@ Public Class frm_Reprocessar_Custo_Final
     ' INICIO DAS ROTINAS ESPECÍFICAS DO SISTEMA
     '
     Private Sub Reprocessar_Custo_Final()
+        Dim lTrans As Boolean = False
         Try
             Dim lReproc As Boolean = False
             dgv_Principal.EndEdit()
@@ -251,6 +252,8 @@ Public Class frm_Reprocessar_Custo_Final
             Dim Ds_DataSet As DataTable
             Ds_DataSet = Ds_Titulos.Tables(0).GetChanges
             '
+            ConexaoBd.CnBanco.BeginTrans()
+            lTrans = True
             For i = 0 To dgv_Principal.RowCount - 1
                 '
                 If Not IsDBNull(dgv_Principal.Rows(i).Cells("X_REPROCESSAR").Value) Then
@@ -288,12 +291,15 @@ Public Class frm_Reprocessar_Custo_Final
                     End If
                 End If
             Next
+            ConexaoBd.CnBanco.CommitTrans()
+            lTrans = False
             '
             If lReproc Then
                 MsgBox("CUSTO FINAL REPROCESSADO COM SUCESSO!", vbExclamation, My.Application.Info.Title)
                 MyBase.Dispose()
             End If
         Catch ex As Exception
+            If lTrans Then Call Transacao_Cancelar(Me)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -356,7 +362,7 @@ Public Class frm_Reprocessar_Custo_Final
     '
     Private Sub dgv_Principal_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgv_Principal.CellContentClick
         Try
-            If dgv_Principal.RowCount > 0 Then
+            If dgv_Principal.RowCount > 0 AndAlso e.RowIndex >= 0 AndAlso e.ColumnIndex = dgv_Principal.Columns("X_REPROCESSAR").Index Then
                 If dgv_Principal.CurrentRow.Cells("X_REPROCESSAR").Value = 1 Then
                     dgv_Principal.CurrentRow.Cells("X_REPROCESSAR").Value = 0
                 ElseIf dgv_Principal.CurrentRow.Cells("X_REPROCESSAR").Value = 0 Then
