@@ -113,6 +113,7 @@ Partial Public Class frm_Requisicao
                 ' A count of 0 or less means the current company and branch have no requisition
                 ' settings row. The form is disposed after the message instead of being left open.
                 Me.Dispose()
+                Exit Sub
 
             End If
 
