@@ -168,22 +168,22 @@ Partial Public Class frm_Requisicao
                 End Select
             End If
 
-            ' This runs after every mode, including read-only, so this flag alone decides whether
-            ' the carteira controls are enabled.
+            ' This runs after every mode, including read-only; the carteira controls are enabled
+            ' only when this flag allows it and the form is in edit mode.
             If X_Permitir_Alterar_Carteira_Requisicao = False Then
                 txt_Carteira.Enabled = False
                 btn_Carteira.Enabled = False
             Else
-                txt_Carteira.Enabled = True
-                btn_Carteira.Enabled = True
+                txt_Carteira.Enabled = btn_Salvar.Enabled
+                btn_Carteira.Enabled = btn_Salvar.Enabled
             End If
 
             If X_Permitir_Alterar_Forma_Pgto_Requisicao = False Then
                 txt_FrPagto.Enabled = False
                 btn_FrPagto.Enabled = False
             Else
-                txt_FrPagto.Enabled = True
-                btn_FrPagto.Enabled = True
+                txt_FrPagto.Enabled = btn_Salvar.Enabled
+                btn_FrPagto.Enabled = btn_Salvar.Enabled
             End If
 
             ' The false branch hides only the OT and control-number fields; the accounting-account
@@ -361,10 +361,10 @@ Partial Public Class frm_Requisicao
     End Sub
 
     Private Sub Excluir()
+        Dim Rst_Delete As ADODB.Recordset = Nothing
         Try
 
             Dim cnBanco_Delete As String
-            Dim Rst_Delete As ADODB.Recordset
 
             ' The button state carries both the X_EXCLUIR permission and the current mode, so
             ' Excluir obeys them however it is triggered.
@@ -471,6 +471,7 @@ Partial Public Class frm_Requisicao
             frm_Principal.st_Status.Text = "Pronto."
 
         Catch ex As Exception
+            Fechar_Recordset(Rst_Delete)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
