@@ -52,7 +52,7 @@ Partial Public Class frm_Requisicao
     End Function
 
     Private Sub Finalizar_Requisicao()
-        Dim TbAux As ADODB.Recordset
+        Dim TbAux As ADODB.Recordset = Nothing
         Dim Sql As String
         Dim Mensagem_Erro As String
 
@@ -208,6 +208,7 @@ Partial Public Class frm_Requisicao
 
         Catch Err_Renamed As System.Exception
 
+            Fechar_Recordset(TbAux)
             Try
                 Call Transacao_Cancelar(Me)
             Catch
@@ -234,7 +235,7 @@ Partial Public Class frm_Requisicao
 
     Private Sub Cancela_Requisicao()
         Dim Sql As String
-        Dim TbAux As ADODB.Recordset
+        Dim TbAux As ADODB.Recordset = Nothing
 
         Try
 
@@ -368,6 +369,7 @@ Partial Public Class frm_Requisicao
             Call Localizar()
 
         Catch Err_Renamed As System.Exception
+            Fechar_Recordset(TbAux)
             Try
                 Call Transacao_Cancelar(Me)
             Catch
