@@ -87,10 +87,11 @@ Partial Public Class frm_Requisicao
                         Procedures.Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing, Reg_Vendedor, SQL_Carteira)
                         SQL_Carteira = String.Empty
                         With Reg_Vendedor
-                            ' If the salesperson code is not found, lbl_Vendedor keeps whatever
-                            ' text it had.
+                            ' If the salesperson code is not found, lbl_Vendedor is cleared.
                             If .RecordCount > 0 Then
                                 Me.lbl_Vendedor.Text = .Fields("DS_ENTIDADE").Value
+                            Else
+                                Me.lbl_Vendedor.Text = ""
                             End If
                             .Close()
                         End With
@@ -122,6 +123,8 @@ Partial Public Class frm_Requisicao
 
     'Gerar Itens Ordem Sevriço
     Private Sub Gerar_Itens_Ordem_Servico()
+        Dim Reg_Requisicao As New ADODB.Recordset
+        Dim Reg_Insert As New ADODB.Recordset
         Try
             If Not IsNumeric(txt_Ordem_Servico.Text) Then
                 Exit Sub
@@ -148,11 +151,10 @@ Partial Public Class frm_Requisicao
             frm_Principal.st_Status.Text = "Aguarde... Verificando Itens Requisição / OS."
             Application.DoEvents()
 
-            ' Loading_Fim is only reached on the success path below.
+            ' Loading_Fim is called on the success path below; on an error Trata_Erros ends the
+            ' loading.
             Loading_Inicia(False)
 
-            Dim Reg_Requisicao As New ADODB.Recordset
-            Dim Reg_Insert As New ADODB.Recordset
             Dim SQL As String = ""
             Dim Codigo_Item As String = ""
 
@@ -266,7 +268,7 @@ Partial Public Class frm_Requisicao
                         frm_Principal.st_Status.Text = "Aguarde... Buscando Código Último Item OS."
                         Application.DoEvents()
 
-                        Codigo_Item = Busca_MaxItem("CD_ITEM", "TBL_ORDEM_SERVICO_ITENS", "CD_ORDEM = " & frm_Ordem_Servico.lbl_Cod.Text)
+                        Codigo_Item = Busca_MaxItem("CD_ITEM", "TBL_ORDEM_SERVICO_ITENS", "CD_ORDEM = " & Valor_Numerico_SQL(txt_Ordem_Servico.Text))
 
                         'Display SQL Code on StatusBar
                         frm_Principal.st_Status.Text = "Aguarde... Verificando Itens Requisição."
@@ -325,6 +327,11 @@ Partial Public Class frm_Requisicao
             Loading_Fim(False)
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
+            ' A row added but not yet written is cancelled first; ADO refuses to close a
+            ' recordset in the middle of an AddNew.
+            If Reg_Insert IsNot Nothing AndAlso Reg_Insert.State = 1 AndAlso Not Reg_Insert.BOF AndAlso Not Reg_Insert.EOF Then Reg_Insert.CancelUpdate()
+            Fechar_Recordset(Reg_Insert)
+            Fechar_Recordset(Reg_Requisicao)
             Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
