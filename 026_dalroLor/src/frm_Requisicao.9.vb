@@ -15,6 +15,11 @@ Partial Public Class frm_Requisicao
     ''' first row of each query is read.
     ''' </summary>
     Private Sub Busca_Natureza(ByVal Cod_Produto As String)
+        Dim Recordset1 As Recordset = Nothing
+        Dim Recordset2 As Recordset = Nothing
+        Dim Recordset3 As Recordset = Nothing
+        Dim Recordset4 As Recordset = Nothing
+        Dim Falhou As Boolean = False
         Try
             Dim sSql As String
             Dim MyUF As String = frm_Principal.st_UF.Text
@@ -26,7 +31,7 @@ Partial Public Class frm_Requisicao
 
             ' A non-numeric product skips every query and leaves Cod_CME and Ds_CME unchanged.
             If IsNumeric(Cod_Produto) Then
-                Dim Recordset1 As New Recordset
+                Recordset1 = New Recordset
                 With Recordset1
                     .ActiveConnection = ConexaoBd.CnBanco
                     .CursorLocation = CursorLocationEnum.adUseClient
@@ -58,7 +63,7 @@ Partial Public Class frm_Requisicao
                     End If
                 End With
 
-                Dim Recordset2 As New Recordset
+                Recordset2 = New Recordset
                 With Recordset2
                     .ActiveConnection = ConexaoBd.CnBanco
                     .CursorLocation = CursorLocationEnum.adUseClient
@@ -91,7 +96,7 @@ Partial Public Class frm_Requisicao
                     End If
                 End With
 
-                Dim Recordset3 As New Recordset
+                Recordset3 = New Recordset
                 With Recordset3
                     .ActiveConnection = ConexaoBd.CnBanco
                     .CursorLocation = CursorLocationEnum.adUseClient
@@ -120,7 +125,7 @@ Partial Public Class frm_Requisicao
                     End If
                 End With
 
-                Dim Recordset4 As New Recordset
+                Recordset4 = New Recordset
                 With Recordset4
                     .ActiveConnection = ConexaoBd.CnBanco
                     .CursorLocation = CursorLocationEnum.adUseClient
@@ -153,7 +158,15 @@ Partial Public Class frm_Requisicao
             frm_Principal.st_Status.Text = "Pronto."
 
         Catch Ex As Exception
+            Falhou = True
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            Fechar_Recordset(Recordset1)
+            Fechar_Recordset(Recordset2)
+            Fechar_Recordset(Recordset3)
+            Fechar_Recordset(Recordset4)
+            ' After a failure the status keeps the mark Trata_Erros left.
+            If Not Falhou Then frm_Principal.st_Status.Text = "Pronto."
         End Try
     End Sub
 
