@@ -110,7 +110,7 @@ Partial Public Class frm_Requisicao_Configuracoes
     End Sub
 
     Private Sub txt_Empresa_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Empresa.Validating
-        Dim Tabela As Recordset
+        Dim Tabela As Recordset = Nothing
         Dim Sql As String = ""
         Try
             ' Text equal to txt_DescCampo is left alone, with no lookup and no error change.
@@ -153,6 +153,8 @@ Partial Public Class frm_Requisicao_Configuracoes
             End If
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            Fechar_Recordset(Tabela)
         End Try
     End Sub
 
