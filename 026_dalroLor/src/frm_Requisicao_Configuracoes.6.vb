@@ -34,6 +34,7 @@ Partial Public Class frm_Requisicao_Configuracoes
     End Sub
 
     Private Sub txt_PrEntrega_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_PrEntrega.Validating
+        Dim rst As ADODB.Recordset = Nothing
         Try
             ' Text equal to txt_DescCampo skips validation entirely, leaving the label and error
             ' icon as they were.
@@ -44,7 +45,7 @@ Partial Public Class frm_Requisicao_Configuracoes
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Prazo de Entrega."
                 ' Lets the status text repaint before the query blocks the UI thread.
                 Application.DoEvents()
-                Dim rst As New ADODB.Recordset
+                rst = New ADODB.Recordset
                 Dim Comando As String
 
                 With rst
@@ -78,6 +79,7 @@ Partial Public Class frm_Requisicao_Configuracoes
                 Provider_Erro(frm_Principal.ErrorProvider, txt_PrEntrega, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
             End If
         Catch Ex As Exception
+            Fechar_Recordset(rst)
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -116,12 +118,13 @@ Partial Public Class frm_Requisicao_Configuracoes
     End Sub
 
     Private Sub txt_Cliente_Padrao_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Cliente_Padrao.Validating
+        Dim rst As ADODB.Recordset = Nothing
         Try
             If txt_Cliente_Padrao.Text = txt_DescCampo Then Exit Sub
             If IsNumeric(txt_Cliente_Padrao.Text) Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Vendedor."
                 Application.DoEvents()
-                Dim rst As New ADODB.Recordset
+                rst = New ADODB.Recordset
                 Dim Comando As String
 
                 With rst
@@ -150,6 +153,7 @@ Partial Public Class frm_Requisicao_Configuracoes
                 Provider_Erro(frm_Principal.ErrorProvider, txt_Cliente_Padrao, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
             End If
         Catch Ex As Exception
+            Fechar_Recordset(rst)
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -189,12 +193,13 @@ Partial Public Class frm_Requisicao_Configuracoes
     End Sub
 
     Private Sub txt_Vendedor_Padrao_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Vendedor_Padrao.Validating
+        Dim rst As ADODB.Recordset = Nothing
         Try
             If txt_Vendedor_Padrao.Text = txt_DescCampo Then Exit Sub
             If IsNumeric(txt_Vendedor_Padrao.Text) Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Transportador."
                 Application.DoEvents()
-                Dim rst As New ADODB.Recordset
+                rst = New ADODB.Recordset
                 Dim Comando As String
 
                 With rst
@@ -221,6 +226,7 @@ Partial Public Class frm_Requisicao_Configuracoes
                 Provider_Erro(frm_Principal.ErrorProvider, txt_Vendedor_Padrao, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
             End If
         Catch Ex As Exception
+            Fechar_Recordset(rst)
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
