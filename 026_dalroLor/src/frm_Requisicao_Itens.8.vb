@@ -13,6 +13,7 @@ Partial Public Class frm_Requisicao_Itens
     End Sub
 
     Private Sub txt_Almoxarifado_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Almoxarifado.Validating
+        Dim rsn As ADODB.Recordset = Nothing
         Try
             If txt_Almoxarifado.Text = "" Then
                 Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Almoxarifado, "Código do Almoxarifado é Obrigatório.", ErrorIconAlignment.MiddleLeft)
@@ -28,7 +29,7 @@ Partial Public Class frm_Requisicao_Itens
 
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Almoxarifado."
                 Application.DoEvents()
-                Dim rsn As New ADODB.Recordset
+                rsn = New ADODB.Recordset
                 Dim sSQL_Busca As String = ""
 
                 With rsn
@@ -60,6 +61,8 @@ Partial Public Class frm_Requisicao_Itens
             End If
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+        Finally
+            Fechar_Recordset(rsn)
         End Try
     End Sub
 
