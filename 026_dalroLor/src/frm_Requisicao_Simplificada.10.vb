@@ -202,7 +202,7 @@ Partial Public Class frm_Requisicao_Simplificada
             ' Both halves of the UNION must keep the same column count and order. Service rows
             ' show up under CD_MATERIAL and DS_MATERIAL, take 0 for both discount columns, and use
             ' VL_TOTAL as their net total. ORDER BY sorts the combined result.
-            Dim Comando As String = "SELECT CD_ID, CD_ITEM, CD_MATERIAL, DS_MATERIAL, NR_QUANTIDADE, VL_UNITARIO, 0 AS VL_DESCONTO, 0 AS PR_DESCONTO, VL_TOTAL, VL_TOTAL - VL_DESCONTO AS VL_TOTAL_LIQUIDO, 'Remover' AS X_EXCLUIR_PRODUTO " & _
+            Dim Comando As String = "SELECT CD_ID, CD_ITEM, CD_MATERIAL, DS_MATERIAL, NR_QUANTIDADE, VL_UNITARIO, VL_DESCONTO, PR_DESCONTO, VL_TOTAL, VL_TOTAL - VL_DESCONTO AS VL_TOTAL_LIQUIDO, 'Remover' AS X_EXCLUIR_PRODUTO " & _
                                     "FROM DBO.SEL_REQUISICAO_ITENS    WHERE (CD_REQUISICAO = " & lbl_Cod.Text & ") " & _
                                     "UNION SELECT CD_ID, CD_ITEM, CD_SERVICO,  DS_SERVICO,  NR_QUANTIDADE, VL_UNITARIO, 0 AS VL_DESCONTO, 0 AS PR_DESCONTO, VL_TOTAL, VL_TOTAL               AS VL_TOTAL_LIQUIDO, 'Remover' AS X_EXCLUIR_PRODUTO " & _
                                     "FROM DBO.SEL_REQUISICAO_SERVICOS WHERE (CD_REQUISICAO = " & lbl_Cod.Text & ") ORDER BY CD_ITEM DESC"
