@@ -36,6 +36,8 @@ Partial Public Class frm_Requisicao_Simplificada
 
                     If MsgBox("Confirma Remover Produto " & dgv_Detalhamento.CurrentRow.Cells(2).Value & " ?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = vbNo Then
 
+                        frm_Principal.st_Status.Text = "Pronto."
+
                         Exit Sub
 
                     End If
@@ -48,6 +50,8 @@ Partial Public Class frm_Requisicao_Simplificada
                 Else
 
                     If MsgBox("Confirma Remover Produto " & dgv_Detalhamento.CurrentRow.Cells(2).Value & " ?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = vbNo Then
+
+                        frm_Principal.st_Status.Text = "Pronto."
 
                         Exit Sub
 
@@ -70,6 +74,8 @@ Partial Public Class frm_Requisicao_Simplificada
                 ConexaoBd.CnBanco.Execute("SP_TOTAL_REQUISICAO " & lbl_Cod.Text)
 
             Else
+
+                frm_Principal.st_Status.Text = "Pronto."
 
                 Exit Sub
 
