@@ -16,13 +16,13 @@ Partial Public Class frm_Requisicao_Simplificada
     Inherits System.Windows.Forms.Form
 
     Private Sub txt_TabelaContabil_Validating(sender As Object, e As CancelEventArgs) Handles txt_TabelaContabil.Validating
+        Dim Rst_TabelaContabil As New ADODB.Recordset
         Try
             If txt_TabelaContabil.Text = Variaveis.txt_DescCampo Then Exit Sub
             If IsNumeric(txt_TabelaContabil.Text) Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela Contábil."
                 Application.DoEvents()
 
-                Dim Rst_TabelaContabil As New ADODB.Recordset
                 With Rst_TabelaContabil
                     .ActiveConnection = CnBanco
                     .CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -55,6 +55,7 @@ Partial Public Class frm_Requisicao_Simplificada
                 Provider_Erro(frm_Principal.ErrorProvider, txt_TabelaContabil, "", ErrorIconAlignment.MiddleLeft)
             End If
         Catch ex As Exception
+            Fechar_Recordset(Rst_TabelaContabil)
             Trata_Erros(ex.Message & vbNewLine &
                         "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
         End Try
