@@ -253,22 +253,22 @@ Partial Public Class frm_Requisicao_Simplificada
             End If
 
             ' This runs after the Select for every Comando, including the read-only branch. These
-            ' two flags therefore set the final enabled state of the wallet and payment-method
-            ' fields.
+            ' two flags, together with the save button state, therefore set the final enabled
+            ' state of the wallet and payment-method fields.
             If X_Permitir_Alterar_Carteira_Requisicao = False Then
                 txt_Carteira.Enabled = False
                 btn_Carteira.Enabled = False
             Else
-                txt_Carteira.Enabled = True
-                btn_Carteira.Enabled = True
+                txt_Carteira.Enabled = btn_Salvar.Enabled
+                btn_Carteira.Enabled = btn_Salvar.Enabled
             End If
 
             If X_Permitir_Alterar_Forma_Pgto_Requisicao = False Then
                 txt_FrPagto.Enabled = False
                 btn_FrPagto.Enabled = False
             Else
-                txt_FrPagto.Enabled = True
-                btn_FrPagto.Enabled = True
+                txt_FrPagto.Enabled = btn_Salvar.Enabled
+                btn_FrPagto.Enabled = btn_Salvar.Enabled
             End If
 
             frm_Principal.st_Status.Text = "Pronto."
