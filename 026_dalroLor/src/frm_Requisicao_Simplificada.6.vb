@@ -328,6 +328,7 @@ Partial Public Class frm_Requisicao_Simplificada
                             lbl_Vendedor.Text = Ds_Vendedor_Padrao
                         Else
                             txt_Vendedor.Text = ""
+                            lbl_Vendedor.Text = ""
                         End If
                     End If
 
