@@ -213,6 +213,7 @@ Partial Public Class frm_Requisicao_Simplificada
                         End If
 
                     End If
+                    .Close()
                 End With
 
                 'POR MATERIAL SAIDA - SE NAO ACHOU COD CME POR MATERIAL PADRAO
@@ -254,6 +255,7 @@ Partial Public Class frm_Requisicao_Simplificada
                         End If
 
                     End If
+                    .Close()
                 End With
 
                 'POR GRUPO APOS VERIFICAR MATERIAL SAIDA
@@ -292,6 +294,7 @@ Partial Public Class frm_Requisicao_Simplificada
                         End If
 
                     End If
+                    .Close()
                 End With
 
                 'POR FILIAL
@@ -331,6 +334,7 @@ Partial Public Class frm_Requisicao_Simplificada
                         End If
 
                     End If
+                    .Close()
                 End With
 
             End If
@@ -390,7 +394,7 @@ Partial Public Class frm_Requisicao_Simplificada
 
                     ' A positive reduction on the grid wins. Otherwise Validar_Reducao decides,
                     ' starting from "0".
-                    If Ds.Tables(0).Rows(0)("NR_PERCENTUAL_RED_ICMS").ToString > 0 Then
+                    If IsNumeric(Ds.Tables(0).Rows(0)("NR_PERCENTUAL_RED_ICMS").ToString) AndAlso Ds.Tables(0).Rows(0)("NR_PERCENTUAL_RED_ICMS").ToString > 0 Then
 
                         Pr_Reducao_ICMS = Ds.Tables(0).Rows(0)("NR_PERCENTUAL_RED_ICMS").ToString
 
