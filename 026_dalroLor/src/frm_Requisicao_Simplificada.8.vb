@@ -54,6 +54,8 @@ Partial Public Class frm_Requisicao_Simplificada
             Sql = String.Empty
             If TbTemp.RecordCount > 0 Then
                 MsgBox("Atenção Orçamento-Dav já gerado com essa Requisição!" & vbNewLine & "Código do Lançamento do Orçamento: " & TbTemp.Fields("CD_ORCAMENTO").Value, MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                TbTemp.Close()
+                TbTemp = Nothing
                 Exit Sub
             End If
             TbTemp.Close()
