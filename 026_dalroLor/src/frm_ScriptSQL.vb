@@ -1,5 +1,6 @@
 Imports System.Data.SqlClient
 Imports System.Text
+Imports System.Text.RegularExpressions
 Public Class frm_ScriptSQL
     Dim TbSQL As New ADODB.Recordset
     Dim TbPermissoes As New ADODB.Recordset
@@ -25,7 +26,7 @@ Public Class frm_ScriptSQL
             Dim nCodigoFormulario As Long = retornarValorConsulta(Of Long)("SELECT CD_FORMULARIO FROM TBL_FORMULARIOS WHERE DS_NOMEFORM = 'frm_ScriptSQL'", 0, False)
 
             If nCodigoFormulario > 0 Then
-                Dim Cn_Connection As SqlConnection = New SqlConnection(Variaveis.StringConnAdoNetBancoLOG)
+                Using Cn_Connection As SqlConnection = New SqlConnection(Variaveis.StringConnAdoNetBancoLOG)
 
                 Dim strSQL As New StringBuilder()
                 strSQL.Append("INSERT INTO DBO.TBL_LOG ( ")
@@ -48,6 +49,7 @@ Public Class frm_ScriptSQL
 
                 Call command.ExecuteNonQuery()
                 Call Cn_Connection.Close()
+                End Using
             End If
         Catch ex As Exception
             Call MsgBox($"NÃO FOI POSSÍVEL GRAVAR LOG DE DADOS!{vbNewLine}Motivo: {ex.Message}", MsgBoxStyle.Exclamation, My.Application.Info.Title)
@@ -518,8 +520,8 @@ Public Class frm_ScriptSQL
 
                 Dim consultaNota As New StringBuilder
 
-                consultaNota.AppendLine($"DECLARE @dataPesquisaInicio AS DATETIME = '{DateTime.Now.AddMonths(-6).ToString("dd/MM/yyyy")}'")
-                consultaNota.AppendLine($"DECLARE @dataPesquisaFim AS DATETIME = '{DateTime.Now.ToString("dd/MM/yyyy")}'")
+                consultaNota.AppendLine($"DECLARE @dataPesquisaInicio AS DATETIME = '{DateTime.Now.AddMonths(-6).ToString("yyyyMMdd")}'")
+                consultaNota.AppendLine($"DECLARE @dataPesquisaFim AS DATETIME = '{DateTime.Now.ToString("yyyyMMdd")}'")
                 Dim tiposNota As List(Of List(Of String)) = New List(Of List(Of String)) From {
                     New List(Of String) From {"TBL_NOTAS_FATURAMENTO", "CD_LANCAMENTO"},
                     New List(Of String) From {"TBL_NOTAS_EMITIDAS", "CD_NOTA"},
@@ -714,7 +716,7 @@ Public Class frm_ScriptSQL
             nQuery = txt_Script.Text
 
             If X_DatabaseComparer.Checked Then
-                nQuery = Replace(txt_Script.Text, "GO", "")
+                nQuery = Regex.Replace(txt_Script.Text, "^[ \t]*GO[ \t]*(?=\r?$)", "", RegexOptions.Multiline)
                 nQuery = Replace(nQuery, "sp_rename", "exec sp_rename")
             End If
 
