@@ -3,10 +3,11 @@ Partial Public Class frm_Servicos
     Inherits System.Windows.Forms.Form
 
     Private Sub btn_Unificar_Cadastro_Click(sender As Object, e As EventArgs) Handles btn_Unificar_Cadastro.Click
+        Dim Ds As New ADODB.Recordset
         Try
             If MsgBox("Confirma Unificar Cadastro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.No Then Exit Sub
             If InputBox("Digite a Senha : ", "Senha", "") = "#senh@" Then
-                Dim Ds As New ADODB.Recordset, Sql As String
+                Dim Sql As String
                 Dim Itens As Long = 0
                 Dim Cd_Material As String = ""
                 Dim Ds_Existe As String = ""
@@ -21,6 +22,7 @@ Partial Public Class frm_Servicos
                     Sql = ""
                     If .RecordCount > 0 Then
                         .MoveFirst()
+                        Try
                         ConexaoBd.CnBanco.Execute("ALTER TABLE DBO.TBL_NOTAS_FATURAMENTO_SERVICOS DISABLE TRIGGER TBL_NOTAS_FATURAMENTO_SERVICOS_REGINSERIR")
                         ConexaoBd.CnBanco.Execute("ALTER TABLE DBO.TBL_ORDEM_SERVICO_SERVICOS DISABLE TRIGGER TRG_TBL_ORDEM_SERVICO_SERVICOS_REGATUALIZAR")
                         ConexaoBd.CnBanco.Execute("ALTER TABLE DBO.TBL_REQUISICAO_SERVICOS DISABLE TRIGGER TRG_TBL_REQUISICAO_SERVICOS_REGATUALIZAR")
@@ -54,7 +56,7 @@ Partial Public Class frm_Servicos
                                 Procedures.GravarMD5(String.Format("CD_SERVICO = {0}", Cd_Material), "TBL_ORCAMENTOS_SERVICOS", "")
                                 Procedures.GravarMD5(String.Format("CD_SERVICO = {0}", Cd_Material), "TBL_FINANCEIRO_PROJECOES_PARCELAS", "")
                                 Procedures.GravarMD5(String.Format("CD_SERVICO = {0}", Cd_Material), "TBL_SERVICOS_ALIQUOTA_ISS", "")
-                                Procedures.GravarMD5(String.Format("CD_SERVICO = {0}", Cd_Material), "TBL_MATERIAIS", "")
+                                Procedures.GravarMD5(String.Format("CD_MATERIAL = {0}", Cd_Material), "TBL_MATERIAIS", "")
                                 frm_Principal.st_Status.Text = "Pronto."
                             Else
                                 Ds_Existe = Ds_Existe & .Fields("CD_SERVICO").Value & ": " & .Fields("DS_SERVICO").Value & vbNewLine
@@ -63,9 +65,11 @@ Partial Public Class frm_Servicos
                             .MoveNext()
                         Loop
 
+                        Finally
                         ConexaoBd.CnBanco.Execute("ALTER TABLE DBO.TBL_NOTAS_FATURAMENTO_SERVICOS ENABLE TRIGGER TBL_NOTAS_FATURAMENTO_SERVICOS_REGINSERIR")
                         ConexaoBd.CnBanco.Execute("ALTER TABLE DBO.TBL_ORDEM_SERVICO_SERVICOS ENABLE TRIGGER TRG_TBL_ORDEM_SERVICO_SERVICOS_REGATUALIZAR")
                         ConexaoBd.CnBanco.Execute("ALTER TABLE DBO.TBL_REQUISICAO_SERVICOS ENABLE TRIGGER TRG_TBL_REQUISICAO_SERVICOS_REGATUALIZAR")
+                        End Try
 
                         If Itens > 0 Then
                             MsgBox("Unificação Concluída com Sucesso." & vbNewLine & "Número de Serviços Importados: " & Itens, vbInformation, My.Application.Info.Title)
@@ -88,6 +92,8 @@ Partial Public Class frm_Servicos
             frm_Principal.st_Status.Text = "Pronto."
         Catch Ex As Exception
             Call Procedures.Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            Fechar_Recordset(Ds)
         End Try
     End Sub
 
