@@ -117,9 +117,10 @@ Partial Public Class frm_Simulador_Venda
 
   ''' <summary>
   ''' Sets txt_VlCusto_Calculo from the cost basis chosen in cmb_Preco_Sugerido. Any exception here
-  ''' is caught with no message to the user.
+  ''' is reported through Trata_Erros.
   ''' </summary>
   Private Sub Get_Valor_Custo_Calculo()
+    Dim myrs As New ADODB.Recordset
     Try
       If Not IsNumeric(txt_Produto.Text) Then
         Exit Sub
@@ -128,7 +129,6 @@ Partial Public Class frm_Simulador_Venda
       frm_Principal.st_Status.Text = "Aguarde... Pesquisando Valor Custo Calcular."
       Application.DoEvents()
 
-      Dim myrs As New ADODB.Recordset
       Dim filtro As String = ""
       With myrs
         .ActiveConnection = cnBanco
@@ -166,6 +166,8 @@ Partial Public Class frm_Simulador_Venda
       End With
       myrs = Nothing
     Catch Excecao As Exception
+      Fechar_Recordset(myrs)
+      Trata_Erros(Excecao.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
     End Try
   End Sub
 
@@ -370,9 +372,9 @@ Partial Public Class frm_Simulador_Venda
       ' Desconsidera os cálculos quando a seleção for igual a manual sugerido.
       If cmb_Preco_Sugerido.SelectedIndex <> 4 Then
         If (IsNumeric(txt_VlCusto_Calculo.Text)) Then
-          ' Only recalculated when the typed text parses. Non-numeric text is left for
+          ' Only normalized when the typed text parses. Non-numeric text is left for
           ' Formata_Campos.
-          txt_VlCusto_Calculo.Text = CDbl(Vl_Custo_Medio) * CDbl(txt_PrPis.Text)
+          txt_VlCusto_Calculo.Text = CDbl(txt_VlCusto_Calculo.Text)
         End If
       End If
       Formata_Campos(True)
