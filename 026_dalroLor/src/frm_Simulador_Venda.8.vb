@@ -163,7 +163,7 @@ Partial Public Class frm_Simulador_Venda
                         txt_CME_Saidas_FUF.Text = Ds_Rod.Tables(0).Rows(0).Item("CD_CME_SAIDA").ToString
                         lbl_CME_Saidas_FUF.Text = Ds_Rod.Tables(0).Rows(0).Item("DS_CME_SAIDA").ToString
                         txt_PrIcms.Text = Ds_Rod.Tables(0).Rows(0).Item("AL_ICMS").ToString
-                        If Ds_Rod.Tables(0).Rows(0).Item("NR_PERCENTUAL_RED_ICMS").ToString > 0 Then
+                        If Not IsDBNull(Ds_Rod.Tables(0).Rows(0).Item("NR_PERCENTUAL_RED_ICMS")) AndAlso Ds_Rod.Tables(0).Rows(0).Item("NR_PERCENTUAL_RED_ICMS").ToString > 0 Then
                             txt_PrReducao.Text = Ds_Rod.Tables(0).Rows(0).Item("NR_PERCENTUAL_RED_ICMS").ToString
                         Else
                             txt_PrReducao.Text = Funcoes.Validar_Reducao(Me, Cod_Produto, txt_PrReducao.Text)
