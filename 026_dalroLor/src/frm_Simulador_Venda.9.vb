@@ -18,10 +18,12 @@ Partial Public Class frm_Simulador_Venda
 
             ' These are zeroed before Get_Impostos, so a field the reload does not set drops back
             ' to zero instead of keeping the previous value. The ICMS credit box and its value
-            ' label are not in this list, so they keep what they held unless Get_Impostos sets
+            ' label are in this list too, so they drop back to zero unless Get_Impostos sets
             ' them.
             txt_PrIcms.Text = 0
             txt_PrIcmsST.Text = 0
+            txt_PrIcms_Credito.Text = 0
+            lbl_VlIcms_Credito.Text = 0
             txt_PrPis_Credito.Text = 0
             lbl_VlPis_Credito.Text = 0
             txt_PrCofins_Credito.Text = 0
