@@ -366,7 +366,7 @@ Partial Public Class frm_Tabela_Contabil
             End If
 
             ' Must run before Corrigir_Sequencia. It gives the current company to every row that
-            ' has none, and the renumbering loop only moves past rows that have a company.
+            ' has none, and the renumbering loop only numbers rows that have a company.
             If cmb_Multipla_Contabilizacao.SelectedIndex = 1 And dgv_Detalhamento.RowCount > 0 Then
                 Seta_Empresa()
             End If
@@ -436,7 +436,7 @@ Partial Public Class frm_Tabela_Contabil
                 TbDetalhamento = Nothing
             End With
         Catch ex As Exception
-            Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            Throw
         End Try
     End Sub
 
@@ -479,8 +479,8 @@ Partial Public Class frm_Tabela_Contabil
                                            " WHERE CD_TABELA_CONTABIL = " & lbl_Cod.Text &
                                            " AND CD_ITEM = " & TbDetalhamento.Fields("CD_ITEM").Value)
 
-                            .MoveNext()
                         End If
+                        .MoveNext()
                     Loop
                 End If
 
