@@ -116,6 +116,9 @@ Partial Public Class frm_Tabela_Contabil
 
         Catch Ex As Exception
             Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+        Finally
+            '   Finaliza a Barra de Progresso.
+            Call Loading_Fim(False)
         End Try
 
     End Sub
@@ -393,9 +396,8 @@ Partial Public Class frm_Tabela_Contabil
                     ' The client-side cursor holds a copy of the rows, so the UPDATEs run through
                     ' CnBanco do not change the rows being walked.
                     Do While Not .EOF
-                        ' Single quotes in the rule text are doubled so the text stays inside its
-                        ' SQL string literal.
-                        CnBanco.Execute("UPDATE DBO.TBL_CONTABIL_TABELA_CONTABIL_CONFIGURACAO SET CD_ITEM = " & Seq & " WHERE (CD_TABELA_CONTABIL = " & lbl_Cod.Text & ") AND (CD_ITEM = " & Tb.Fields.Item("CD_ITEM").Value & ") AND CD_EMPRESA = " & IIf(cmb_Multipla_Contabilizacao.SelectedIndex = 1, Codigo_Empresa, "NULL") & " AND DS_REGRA = " & IIf(Trim(txt_Regra_Contabil.Text).Length > 0, "'" & Replace(txt_Regra_Contabil.Text, "'", "''") & "'", "NULL"))
+                        ' Each row is matched by table, item and company.
+                        CnBanco.Execute("UPDATE DBO.TBL_CONTABIL_TABELA_CONTABIL_CONFIGURACAO SET CD_ITEM = " & Seq & " WHERE (CD_TABELA_CONTABIL = " & lbl_Cod.Text & ") AND (CD_ITEM = " & Tb.Fields.Item("CD_ITEM").Value & ") AND CD_EMPRESA " & IIf(cmb_Multipla_Contabilizacao.SelectedIndex = 1, "= " & Codigo_Empresa, "IS NULL"))
 
                         Seq += 1
 
