@@ -504,7 +504,7 @@ Partial Public Class frm_Tabela_Contabil
 
             ' The credit account may not equal the debit account. This check exits before the
             ' lookup and does not set e.Cancel, so focus can still leave the field.
-            If txt_Conta_Credito.Text.Equals(txt_Conta_Debito.Text) Then
+            If Trim(txt_Conta_Credito.Text) <> "" AndAlso txt_Conta_Credito.Text.Equals(txt_Conta_Debito.Text) Then
 
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Credito, "Conta Contábil já informada a Débito", ErrorIconAlignment.MiddleLeft)
 
