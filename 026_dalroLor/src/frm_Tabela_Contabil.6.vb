@@ -127,10 +127,10 @@ Partial Public Class frm_Tabela_Contabil
                 Exit Sub
             End If
             If cmb_Multipla_Contabilizacao.SelectedIndex = 0 Then
-                If (cmb_Origem_Credito.SelectedIndex = 0 And Not IsNumeric(txt_Conta_Credito.Text)) Then
+                If (cmb_Origem_Credito.SelectedIndex = 1 And Not IsNumeric(txt_Conta_Credito.Text)) Then
                     Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Credito, "Código do Conta Crédito é Obrigatório.", ErrorIconAlignment.MiddleLeft)
                 End If
-                If (cmb_Origem_Debito.SelectedIndex = 0 And Not IsNumeric(txt_Conta_Debito.Text)) Then
+                If (cmb_Origem_Debito.SelectedIndex = 1 And Not IsNumeric(txt_Conta_Debito.Text)) Then
                     Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Debito, "Código do Conta Débito é Obrigatório.", ErrorIconAlignment.MiddleLeft)
                 End If
             End If
@@ -167,8 +167,9 @@ Partial Public Class frm_Tabela_Contabil
                                          IIf(cmb_Multipla_Contabilizacao.SelectedIndex = 1, Codigo_Empresa, "NULL") & "," & _
                                          IIf(Trim(txt_Regra_Contabil.Text).Length > 0, "'" & Replace(txt_Regra_Contabil.Text, "'", "''") & "'", "NULL") & ")")
                 ' Reads the item number back, so lbl_Item now holds a number and the next save of
-                ' this item takes the UPDATE branch.
-                lbl_Item.Text = Busca_MaxItem("CD_ITEM", "TBL_CONTABIL_TABELA_CONTABIL_CONFIGURACAO", "CD_TABELA_CONTABIL = " & lbl_Cod.Text)
+                ' this item takes the UPDATE branch. Busca_MaxItem gives the highest item plus one,
+                ' so one is taken off to get the item just inserted.
+                lbl_Item.Text = Busca_MaxItem("CD_ITEM", "TBL_CONTABIL_TABELA_CONTABIL_CONFIGURACAO", "CD_TABELA_CONTABIL = " & lbl_Cod.Text) - 1
             Else
                 ' A non-numeric account or history box writes NULL, which clears any value stored
                 ' earlier.
@@ -184,8 +185,8 @@ Partial Public Class frm_Tabela_Contabil
                                 " AND CD_ITEM = " & lbl_Item.Text)
             End If
             ' Relies on lbl_Item holding a number; text that does not convert throws and ends in
-            ' the handler below. Item 4 gives 3.
-            Codigo_Pesquisado = lbl_Item.Text - 1
+            ' the handler below. Item 4 reloads item 4.
+            Codigo_Pesquisado = lbl_Item.Text
             If cmb_Multipla_Contabilizacao.SelectedIndex = 1 Then
                 ' Runs here only for multiple accounting; after a delete it always runs.
                 Corrigir_Sequencia()
