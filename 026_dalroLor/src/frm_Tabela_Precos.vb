@@ -168,9 +168,10 @@ Public Class frm_Tabela_Precos
                         Application.DoEvents()
                         ' The Validating handler is called directly to fill lbl_Filial and set the
                         ' error icon for the session's branch; the Cancel flag it may set is not
-                        ' read. It runs before txt_DescCampo is cleared below, so the lookup is
-                        ' skipped when that value still equals the branch code.
+                        ' read. txt_DescCampo is cleared first so the lookup always runs for the
+                        ' branch code.
                         Dim Arg As New System.ComponentModel.CancelEventArgs()
+                        txt_DescCampo = ""
                         ed_Filial.Text = Codigo_Filial
                         ed_Filial_Validating(Me, Arg)
 
