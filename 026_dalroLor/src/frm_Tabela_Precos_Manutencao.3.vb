@@ -219,7 +219,7 @@ Partial Public Class frm_Tabela_Precos_Manutencao
                                         Next
                                     End If
 
-                                    If Me.dgv_Pesquisa.Rows(i).Cells("NR_MARGEM_SITUACAO_TRIBUTARIA").Value = True Then
+                                    If Not IsDBNull(Me.dgv_Pesquisa.Rows(i).Cells("NR_MARGEM_SITUACAO_TRIBUTARIA").Value) Then
                                         If CDbl(Me.dgv_Pesquisa.Rows(i).Cells("NR_MARGEM_SITUACAO_TRIBUTARIA").Value) > 0 Then
                                             Desconto = CDbl(Desconto) + ((CDbl(Desconto) * (CDbl(Me.dgv_Pesquisa.Rows(i).Cells("NR_MARGEM_SITUACAO_TRIBUTARIA").Value) / 100)))
                                         End If
@@ -293,7 +293,7 @@ Partial Public Class frm_Tabela_Precos_Manutencao
                                         Next
                                     End If
 
-                                    If Me.dgv_Pesquisa.Rows(i).Cells("NR_MARGEM_SITUACAO_TRIBUTARIA").Value = True Then
+                                    If Not IsDBNull(Me.dgv_Pesquisa.Rows(i).Cells("NR_MARGEM_SITUACAO_TRIBUTARIA").Value) Then
                                         If CDbl(Me.dgv_Pesquisa.Rows(i).Cells("NR_MARGEM_SITUACAO_TRIBUTARIA").Value) > 0 Then
                                             Desconto = CDbl(Desconto) + ((CDbl(Desconto) * (CDbl(Me.dgv_Pesquisa.Rows(i).Cells("NR_MARGEM_SITUACAO_TRIBUTARIA").Value) / 100)))
                                         End If
