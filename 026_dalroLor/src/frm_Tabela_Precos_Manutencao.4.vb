@@ -131,7 +131,7 @@ Partial Public Class frm_Tabela_Precos_Manutencao
 
                 End If
             ElseIf Not (IsDBNull(dgv_Pesquisa.Rows(Indice).Cells("VL_MARGEM").Value)) AndAlso _
-                Not (IsDBNull(dgv_Pesquisa.Rows(Indice).Cells("VL_MARGEM").Value)) AndAlso _
+                Not (IsDBNull(dgv_Pesquisa.Rows(Indice).Cells("VL_CUSTO_MEDIO").Value)) AndAlso _
                 (CDbl(dgv_Pesquisa.Rows(Indice).Cells("VL_MARGEM").Value) > 0 And _
                 CDbl(dgv_Pesquisa.Rows(Indice).Cells("VL_CUSTO_MEDIO").Value) > 0) Then
 
