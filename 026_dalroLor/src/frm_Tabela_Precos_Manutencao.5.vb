@@ -255,7 +255,7 @@ Partial Public Class frm_Tabela_Precos_Manutencao
                 ' KeyPress filtering does not see pasted text, so the whole value is checked again
                 ' here. Only digits, ';', ',', '.' and spaces pass. The box is never empty here
                 ' because of the check above.
-                If Not System.Text.RegularExpressions.Regex.IsMatch(txt_Produto.Text, "^[0-9;,. ]*$") Then
+                If Not System.Text.RegularExpressions.Regex.IsMatch(txt_Produto.Text, "^ *([0-9]+\.?[0-9]*|\.[0-9]+)( *[;,] *([0-9]+\.?[0-9]*|\.[0-9]+))* *$") Then
                     Provider_Erro(frm_Principal.ErrorProvider, txt_Produto, "Nenhum Produto com este Código.", ErrorIconAlignment.MiddleLeft)
                     e.Cancel = True
                     Exit Sub
