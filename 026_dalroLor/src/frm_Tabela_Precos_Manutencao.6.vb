@@ -26,6 +26,7 @@ Partial Public Class frm_Tabela_Precos_Manutencao
             Dim Comando As String
 
             If txt_Tabela_Preco.Text = "" Then
+                lbl_Tabela_Preco.Text = ""
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_Tabela_Preco, "Código da Tabela de Preço é Obrigatório.", ErrorIconAlignment.MiddleLeft)
                 txt_Tabela_Preco.Focus()
                 Exit Sub
@@ -53,6 +54,11 @@ Partial Public Class frm_Tabela_Precos_Manutencao
                     Dim Numero As Long
                     If Long.TryParse(Parte.Trim(), Numero) Then Codigos.Add(Numero.ToString())
                 Next
+                If Codigos.Count = 0 Then
+                    Call Provider_Erro(frm_Principal.ErrorProvider, txt_Tabela_Preco, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
+                    e.Cancel = True
+                    Exit Sub
+                End If
 
                 Comando = "SELECT DS_TABELA_PRECO FROM DBO.TBL_TABELA_PRECOS " &
                     "WHERE (CD_TABELA_PRECO IN (" + String.Join(",", Codigos) + ") ) AND " &
