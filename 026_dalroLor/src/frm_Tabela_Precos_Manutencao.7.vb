@@ -133,7 +133,7 @@ Partial Public Class frm_Tabela_Precos_Manutencao
         Select Case cmb_Campos.Text
             ' Bulk adjustments take their value from the value box, so the grid's editable columns
             ' are locked. Any other choice unlocks them for direct editing.
-            Case "REAJUSTAR EM %", "REAJUSTAR EM VALOR", "REAJUSTAR CUSTO EM %", "REAJUSTAR CUSTO EM VALOR AGREGADO (ADIÇÃO E SUBTRAÇÃO VALOR ATUAL)", "REAJUSTAR CUSTO EM VALOR DE/PARA", "% COMISSÃO", "REAJUSTAR VALOR PARA", "DESCONTO ADICIONAL [Ex: 10 + 5]", "DESCONTO PROMOCIONAL [Ex: 5 + 10 + 5]"
+            Case "REAJUSTAR EM %", "REAJUSTAR EM VALOR", "REAJUSTAR CUSTO EM %", "REAJUSTAR CUSTO EM VALOR AGREGADO (ADIÇÃO E SUBTRAÇÃO VALOR ATUAL)", "REAJUSTAR CUSTO EM VALOR DE/PARA", "% COMISSÃO", "REAJUSTAR VALOR PARA", "DESCONTO ADICIONAL [Ex: 10 + 5]", "DESCONTO PROMOCIONAL [Ex: 5 + 10 + 5]", "REAJUSTAR CUSTO X LUCRO %", "REAJUSTAR CUSTO X LUCRO (VALOR)"
 
                 dgv_Pesquisa.Columns("PR_COMISSAO").ReadOnly = True
                 dgv_Pesquisa.Columns("VL_UNITARIO").ReadOnly = True
@@ -188,7 +188,7 @@ Partial Public Class frm_Tabela_Precos_Manutencao
 
                         ' CDbl text uses the machine's decimal separator, and SQL needs a dot, so
                         ' a value shown as 12,5 is sent as 12.5.
-                        CnBanco.Execute("UPDATE DBO.TMP_TABELA_PRECOS_MANUTENCAO SET VL_MARGEM = " & Replace(CDbl(Ds_Cadastro.Fields("NR_LUCRO_ESTIMADO").Value), ",", ".") & " WHERE CD_MATERIAL = " & Ds_Cadastro.Fields("CD_MATERIAL").Value)
+                        CnBanco.Execute("UPDATE DBO.TMP_TABELA_PRECOS_MANUTENCAO SET VL_MARGEM = " & Replace(CDbl(Ds_Cadastro.Fields("NR_LUCRO_ESTIMADO").Value), ",", ".") & " WHERE CD_MATERIAL = " & Ds_Cadastro.Fields("CD_MATERIAL").Value & " AND CD_USUARIO = " & Codigo_Usuario)
                         Ds_Cadastro.MoveNext()
 
                     Loop
