@@ -92,17 +92,18 @@ Partial Public Class frm_Receita_Realizar
 
             ' FILTRO EMPRESA
             If (Trim(txt_Empresa.Text) <> "") Then
-                ' Everything except digits and semicolons is stripped, and each semicolon becomes
-                ' an OR on the same column. Example: "1; 3;5" becomes "1;3;5" and then
+                ' Everything except digits, semicolons and spaces is stripped. Semicolons and spaces
+                ' both separate codes, empty terms are dropped, and each separator becomes an OR on
+                ' the same column. Example: "1; 3 5;" becomes "1;3;5" and then
                 ' "(CD_EMPRESA = 1 OR CD_EMPRESA = 3 OR CD_EMPRESA = 5)". The outer parentheses
-                ' keep the OR list from binding with the surrounding ANDs. Text with no digits, or
-                ' with a leading or trailing semicolon, leaves "= )" or "= OR" in the statement.
-                ' The database then rejects it and the error lands in the Catch.
-                Ds_filtro_Filial_Entradas += " AND (CD_EMPRESA = " & Replace(Regex.Replace(txt_Empresa.Text, "[^0-9;]", ""), ";", " OR CD_EMPRESA = ") & ")"
+                ' keep the OR list from binding with the surrounding ANDs. Text with no digits
+                ' leaves "= )" in the statement. The database then rejects it and the error lands
+                ' in the Catch.
+                Ds_filtro_Filial_Entradas += " AND (CD_EMPRESA = " & Replace(Regex.Replace(Regex.Replace(txt_Empresa.Text, "[^0-9;\s]", ""), "[;\s]+", ";").Trim(";"c), ";", " OR CD_EMPRESA = ") & ")"
                 ' The same list is appended to the payment-date filter, so both filters always
                 ' carry identical company, branch and cost-centre restrictions and differ only in
                 ' the date column.
-                Ds_filtro_Filial_Pagamentos += " AND (CD_EMPRESA = " & Replace(Regex.Replace(txt_Empresa.Text, "[^0-9;]", ""), ";", " OR CD_EMPRESA = ") & ")"
+                Ds_filtro_Filial_Pagamentos += " AND (CD_EMPRESA = " & Replace(Regex.Replace(Regex.Replace(txt_Empresa.Text, "[^0-9;\s]", ""), "[;\s]+", ";").Trim(";"c), ";", " OR CD_EMPRESA = ") & ")"
                 ' The caption uses the text as typed plus the name in lbl_Empresa, not the
                 ' stripped list. Each fragment closes a single-quoted literal, appends Chr(13) and
                 ' reopens the literal. The accumulated text therefore reads as intended only
@@ -114,8 +115,8 @@ Partial Public Class frm_Receita_Realizar
             If (Trim(txt_Filial.Text) <> "") Then
                 ' Same stripping and OR expansion as the company filter. Example: "2;7" gives
                 ' "(CD_FILIAL = 2 OR CD_FILIAL = 7)".
-                Ds_filtro_Filial_Entradas += " AND (CD_FILIAL = " & Replace(Regex.Replace(txt_Filial.Text, "[^0-9;]", ""), ";", " OR CD_FILIAL = ") & ")"
-                Ds_filtro_Filial_Pagamentos += " AND (CD_FILIAL = " & Replace(Regex.Replace(txt_Filial.Text, "[^0-9;]", ""), ";", " OR CD_FILIAL = ") & ")"
+                Ds_filtro_Filial_Entradas += " AND (CD_FILIAL = " & Replace(Regex.Replace(Regex.Replace(txt_Filial.Text, "[^0-9;\s]", ""), "[;\s]+", ";").Trim(";"c), ";", " OR CD_FILIAL = ") & ")"
+                Ds_filtro_Filial_Pagamentos += " AND (CD_FILIAL = " & Replace(Regex.Replace(Regex.Replace(txt_Filial.Text, "[^0-9;\s]", ""), "[;\s]+", ";").Trim(";"c), ";", " OR CD_FILIAL = ") & ")"
                 Ds_Filtro_Relatorio += "' & Chr(13) & 'Filial: " & txt_Filial.Text & " - " & lbl_Filial.Text
             End If
 
@@ -124,8 +125,8 @@ Partial Public Class frm_Receita_Realizar
                 ' Same stripping and OR expansion. The cost-centre filter limits which rows are
                 ' inserted, so the prefix totals computed later only see the cost centres listed
                 ' here.
-                Ds_filtro_Filial_Entradas += " AND (CD_CENTRO_CUSTO = " & Replace(Regex.Replace(txt_Centro_Custo.Text, "[^0-9;]", ""), ";", " OR CD_CENTRO_CUSTO = ") & ")"
-                Ds_filtro_Filial_Pagamentos += " AND (CD_CENTRO_CUSTO = " & Replace(Regex.Replace(txt_Centro_Custo.Text, "[^0-9;]", ""), ";", " OR CD_CENTRO_CUSTO = ") & ")"
+                Ds_filtro_Filial_Entradas += " AND (CD_CENTRO_CUSTO = " & Replace(Regex.Replace(Regex.Replace(txt_Centro_Custo.Text, "[^0-9;\s]", ""), "[;\s]+", ";").Trim(";"c), ";", " OR CD_CENTRO_CUSTO = ") & ")"
+                Ds_filtro_Filial_Pagamentos += " AND (CD_CENTRO_CUSTO = " & Replace(Regex.Replace(Regex.Replace(txt_Centro_Custo.Text, "[^0-9;\s]", ""), "[;\s]+", ";").Trim(";"c), ";", " OR CD_CENTRO_CUSTO = ") & ")"
                 Ds_Filtro_Relatorio += "' & Chr(13) & 'Centro de Custo: " & txt_Centro_Custo.Text & " - " & lbl_Centro_Custo.Text
             End If
 
