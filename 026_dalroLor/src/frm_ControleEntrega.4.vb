@@ -97,7 +97,7 @@ Partial Public Class frm_ControleEntrega
             If (cmb_FiltroStatusEntrega.SelectedIndex = 5) Then sSql = sSql & " AND STATUS_ENTREGA  = 'Entrega Finalizada' " & vbNewLine
 
             If (IsNumeric(txt_Documento_Inicial.Text) And IsNumeric(txt_Documento_Final.Text)) Then
-                sSql = sSql & " AND (SEL_ENTREGAS.NR_DOCUMENTO " & " BETWEEN " & txt_Documento_Inicial.Text & " AND " & txt_Documento_Final.Text & ")" & vbNewLine
+                sSql = sSql & " AND (SEL_ENTREGAS.NR_DOCUMENTO " & " BETWEEN " & CDec(txt_Documento_Inicial.Text).ToString(Globalization.CultureInfo.InvariantCulture) & " AND " & CDec(txt_Documento_Final.Text).ToString(Globalization.CultureInfo.InvariantCulture) & ")" & vbNewLine
             End If
 
             If (Trim(txt_Lancamento.Text) <> "") And IsNumeric(txt_Lancamento.Text) Then
