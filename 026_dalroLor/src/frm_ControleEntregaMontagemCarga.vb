@@ -477,7 +477,7 @@ Public Class frm_ControleEntregaMontagemCarga
             ' A document bound given alone is ignored. Both bounds must be numeric for the range
             ' to apply.
             If IsNumeric(Me.txt_Documento_Inicial.Text) And IsNumeric(Me.txt_Documento_Final.Text) Then
-                Str_Filtro &= " AND SEL_ENTREGAS.NR_DOCUMENTO  BETWEEN " & txt_Documento_Inicial.Text & " AND " & txt_Documento_Final.Text & ""
+                Str_Filtro &= " AND SEL_ENTREGAS.NR_DOCUMENTO  BETWEEN " & CDec(txt_Documento_Inicial.Text).ToString(Globalization.CultureInfo.InvariantCulture) & " AND " & CDec(txt_Documento_Final.Text).ToString(Globalization.CultureInfo.InvariantCulture) & ""
             End If
             If IsNumeric(Me.txt_Lancamento.Text) Then
                 Str_Filtro &= " AND SEL_ENTREGAS.CD_LANCAMENTO = " & txt_Lancamento.Text & " "
