@@ -90,7 +90,7 @@ Partial Public Class frm_Financeiro_Cheques_Impressao_Coletiva
 
                 End If
 
-                Filtro = Filtro & " AND (NR_DOCUMENTO BETWEEN " & txt_NrDocumento_Inicial.Text & " AND " & txt_NrDocumento_Final.Text & ")"
+                Filtro = Filtro & " AND (NR_DOCUMENTO BETWEEN " & CDec(txt_NrDocumento_Inicial.Text).ToString(Globalization.CultureInfo.InvariantCulture) & " AND " & CDec(txt_NrDocumento_Final.Text).ToString(Globalization.CultureInfo.InvariantCulture) & ")"
 
             End If
 
