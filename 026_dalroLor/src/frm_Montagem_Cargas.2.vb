@@ -90,7 +90,7 @@ Partial Public Class frm_Montagem_Cargas
 
             ' The document range is used only when both bounds are numeric.
             If Trim(txt_NrDocumento_Final.Text) <> "" AndAlso IsNumeric(txt_NrDocumento_Inicial.Text) AndAlso IsNumeric(txt_NrDocumento_Final.Text) Then
-                Thefilter_Itens = Thefilter_Itens & " AND (NR_DOCUMENTO BETWEEN " & txt_NrDocumento_Inicial.Text & " AND " & txt_NrDocumento_Final.Text & ")"
+                Thefilter_Itens = Thefilter_Itens & " AND (NR_DOCUMENTO BETWEEN " & CDec(txt_NrDocumento_Inicial.Text).ToString(Globalization.CultureInfo.InvariantCulture) & " AND " & CDec(txt_NrDocumento_Final.Text).ToString(Globalization.CultureInfo.InvariantCulture) & ")"
             End If
 
             If IsNumeric(txt_Entidade.Text) Then
