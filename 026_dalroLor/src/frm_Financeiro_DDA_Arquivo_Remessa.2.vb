@@ -203,7 +203,7 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
 
             ' The document range is applied only when the end value is not blank and both ends are
             ' numeric.
-            If Trim(txt_NrDocumento_Final.Text) <> "" And IsNumeric(txt_NrDocumento_Inicial.Text) And IsNumeric(txt_NrDocumento_Final.Text) Then objString = objString & " AND (NR_DOCUMENTO BETWEEN " & txt_NrDocumento_Inicial.Text & " AND " & txt_NrDocumento_Final.Text & ")"
+            If Trim(txt_NrDocumento_Final.Text) <> "" And IsNumeric(txt_NrDocumento_Inicial.Text) And IsNumeric(txt_NrDocumento_Final.Text) Then objString = objString & " AND (NR_DOCUMENTO BETWEEN " & CDec(txt_NrDocumento_Inicial.Text).ToString(Globalization.CultureInfo.InvariantCulture) & " AND " & CDec(txt_NrDocumento_Final.Text).ToString(Globalization.CultureInfo.InvariantCulture) & ")"
 
             If IsNumeric(txt_Filial.Text) Then objString = objString & " AND (CD_FILIAL = " & txt_Filial.Text & ")"
             If IsNumeric(txt_Entidade.Text) Then objString = objString & " AND (CD_EMPRESA = " & txt_Entidade.Text & ")"
