@@ -112,9 +112,8 @@ Partial Public Class frm_Rel_Fiscal
                         ' is made non-numeric or empty.
                         e.Cancel = True
                     Else
-                        ' A null DS_ENTIDADE cannot be converted to the label's String and throws.
-                        ' The Catch below then reports it.
-                        lbl_Transportador.Text = .Fields.Item("DS_ENTIDADE").Value
+                        ' A null DS_ENTIDADE is shown as an empty description.
+                        lbl_Transportador.Text = Convert.ToString(.Fields.Item("DS_ENTIDADE").Value)
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Transportador, "", ErrorIconAlignment.MiddleLeft)
                     End If
 
@@ -217,7 +216,7 @@ Partial Public Class frm_Rel_Fiscal
                         Provider_Erro(frm_Principal.ErrorProvider, ed_Filial, "Nenhum Registro com este Código", ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
                     Else
-                        lbl_Filial.Text = .Fields.Item("DS_FILIAL").Value
+                        lbl_Filial.Text = Convert.ToString(.Fields.Item("DS_FILIAL").Value)
                         Provider_Erro(frm_Principal.ErrorProvider, ed_Filial, "", ErrorIconAlignment.MiddleLeft)
                     End If
 
@@ -328,7 +327,7 @@ Partial Public Class frm_Rel_Fiscal
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Vendedor, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
                     Else
-                        lbl_Vendedor.Text = .Fields.Item("DS_ENTIDADE").Value
+                        lbl_Vendedor.Text = Convert.ToString(.Fields.Item("DS_ENTIDADE").Value)
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Vendedor, "", ErrorIconAlignment.MiddleLeft)
                     End If
 
@@ -444,7 +443,7 @@ Partial Public Class frm_Rel_Fiscal
                         Provider_Erro(frm_Principal.ErrorProvider, txt_TipoDoc, "Nenhum Registro com este Código", ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
                     Else
-                        lbl_TipoDoc.Text = .Fields.Item("DS_TIPODOCUMENTO").Value
+                        lbl_TipoDoc.Text = Convert.ToString(.Fields.Item("DS_TIPODOCUMENTO").Value)
                         Provider_Erro(frm_Principal.ErrorProvider, txt_TipoDoc, "", ErrorIconAlignment.MiddleLeft)
                     End If
 
@@ -558,7 +557,7 @@ Partial Public Class frm_Rel_Fiscal
                         Provider_Erro(frm_Principal.ErrorProvider, txt_CME, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
                     Else
-                        lbl_CME.Text = .Fields.Item("DS_CME").Value
+                        lbl_CME.Text = Convert.ToString(.Fields.Item("DS_CME").Value)
                         Provider_Erro(frm_Principal.ErrorProvider, txt_CME, "", ErrorIconAlignment.MiddleLeft)
                     End If
 
@@ -674,7 +673,7 @@ Partial Public Class frm_Rel_Fiscal
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Produto, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
                     Else
-                        lbl_Produto.Text = .Fields.Item("DS_MATERIAL").Value
+                        lbl_Produto.Text = Convert.ToString(.Fields.Item("DS_MATERIAL").Value)
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Produto, "", ErrorIconAlignment.MiddleLeft)
                     End If
 
