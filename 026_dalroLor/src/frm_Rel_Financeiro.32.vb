@@ -17,10 +17,10 @@ Partial Public Class frm_Rel_Financeiro
             ' check runs and the error icon keeps its current state.
             If txt_Pr_Multa.Text = Variaveis.txt_DescCampo Then Exit Sub
 
-            ' CDbl throws on text it cannot convert. The Catch below reports it, and
-            ' Formata_Campos is skipped for that input. A value of zero or less leaves any
-            ' existing error icon in place.
-            If CDbl(txt_Pr_Multa.Text) > 0 Then
+            ' Empty text skips the comparison. CDbl throws on other text it cannot convert. The
+            ' Catch below reports it, and Formata_Campos is skipped for that input. A value of
+            ' zero or less leaves any existing error icon in place.
+            If txt_Pr_Multa.Text <> "" AndAlso CDbl(txt_Pr_Multa.Text) > 0 Then
                 Provider_Erro(frm_Principal.ErrorProvider, txt_Pr_Multa, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
             End If
 

@@ -20,10 +20,11 @@ Partial Public Class frm_Rel_Financeiro
             ' When the box holds txt_DescCampo, neither the check nor the formatting runs.
             If txt_NrGrau_Inadimplencia.Text = txt_DescCampo Then Exit Sub
 
-            ' Text is compared with a number by implicit conversion. Empty or non-numeric text
-            ' raises here, so Formata_Campos is skipped and the error goes to Trata_Erros. A value
-            ' of 0 or less leaves any existing error icon in place.
-            If txt_NrGrau_Inadimplencia.Text > 0 Then
+            ' Text is compared with a number by implicit conversion. Empty text skips the
+            ' comparison. Other non-numeric text raises here, so Formata_Campos is skipped and
+            ' the error goes to Trata_Erros. A value of 0 or less leaves any existing error icon
+            ' in place.
+            If txt_NrGrau_Inadimplencia.Text <> "" AndAlso txt_NrGrau_Inadimplencia.Text > 0 Then
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_NrGrau_Inadimplencia, "", ErrorIconAlignment.MiddleLeft)
             End If
 
