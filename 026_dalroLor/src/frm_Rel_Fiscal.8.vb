@@ -439,6 +439,7 @@ Partial Public Class frm_Rel_Fiscal
         ' Variaveis.codigos_Pesquisados as soon as this method returns.
         Dim formPesquisa As frmPesquisaPadraoPraticagem = New frmPesquisaPadraoPraticagem(parametrosPesquisa, 0)
         formPesquisa.ShowDialog()
+        formPesquisa.Dispose()
     End Sub
 
     Private Sub TxtUnidadeProdutiva_Validating(sender As Object, e As CancelEventArgs) Handles txtUnidadeProdutiva.Validating
