@@ -250,12 +250,12 @@ Partial Module Procedures
             frm_Principal.st_Status.Text = "Aguarde... Atualizando Status Séries Saídas - Outras Notas."
             Application.DoEvents()
 
-            ' Serials are matched by DS_NR_SERIE alone. A row is flagged only when the movement is
-            ' strictly later than that row's own DT_ATUALIZACAO, so a movement never flags its own
-            ' row.
+            ' Serials are matched by DS_NR_SERIE within this user's rows. A row is flagged only when
+            ' the movement is strictly later than that row's own DT_ATUALIZACAO, so a movement never
+            ' flags its own row.
             CnBanco.Execute("UPDATE DBO.TMP_MATERIAIS_ESTOQUE_NUMEROS_SERIE " &
                             "SET X_SAIU = 1 " &
-                            "WHERE DS_NR_SERIE IN (SELECT DS_NR_SERIE " &
+                            "WHERE CD_USUARIO = " & Codigo_Usuario & " AND DS_NR_SERIE IN (SELECT DS_NR_SERIE " &
                             "FROM DBO.SEL_CONSULTA_ESTOQUE_SERIES_NOTAS_EMITIDAS_SAIDAS " &
                             "WHERE " & Ds_Filtro & " AND " &
                             "(SEL_CONSULTA_ESTOQUE_SERIES_NOTAS_EMITIDAS_SAIDAS.DT_ATUALIZACAO > TMP_MATERIAIS_ESTOQUE_NUMEROS_SERIE.DT_ATUALIZACAO))")
@@ -267,7 +267,7 @@ Partial Module Procedures
 
             CnBanco.Execute("UPDATE DBO.TMP_MATERIAIS_ESTOQUE_NUMEROS_SERIE " &
                             "SET X_SAIU = 1 " &
-                            "WHERE DS_NR_SERIE IN (SELECT DS_NR_SERIE " &
+                            "WHERE CD_USUARIO = " & Codigo_Usuario & " AND DS_NR_SERIE IN (SELECT DS_NR_SERIE " &
                             "FROM DBO.SEL_CONSULTA_ESTOQUE_SERIES_NOTAS_FATURAMENTO " &
                             "WHERE " & Ds_Filtro & " AND " &
                             "(SEL_CONSULTA_ESTOQUE_SERIES_NOTAS_FATURAMENTO.DT_ATUALIZACAO > TMP_MATERIAIS_ESTOQUE_NUMEROS_SERIE.DT_ATUALIZACAO))")
@@ -280,7 +280,7 @@ Partial Module Procedures
             ' Requisitions with X_ENTRADA = 1 bring a serial back, so this step clears the flag.
             CnBanco.Execute("UPDATE DBO.TMP_MATERIAIS_ESTOQUE_NUMEROS_SERIE " &
                             "SET X_SAIU = 0 " &
-                            "WHERE DS_NR_SERIE IN (SELECT DS_NR_SERIE " &
+                            "WHERE CD_USUARIO = " & Codigo_Usuario & " AND DS_NR_SERIE IN (SELECT DS_NR_SERIE " &
                             "FROM DBO.SEL_CONSULTA_ESTOQUE_SERIES_REQUISICAO " &
                             "WHERE " & Ds_Filtro & " AND " &
                             "(SEL_CONSULTA_ESTOQUE_SERIES_REQUISICAO.DT_ATUALIZACAO > TMP_MATERIAIS_ESTOQUE_NUMEROS_SERIE.DT_ATUALIZACAO)" & " AND " &
@@ -290,7 +290,7 @@ Partial Module Procedures
             ' requisition therefore ends flagged as gone.
             CnBanco.Execute("UPDATE DBO.TMP_MATERIAIS_ESTOQUE_NUMEROS_SERIE " &
                             "SET X_SAIU = 1 " &
-                            "WHERE DS_NR_SERIE IN (SELECT DS_NR_SERIE " &
+                            "WHERE CD_USUARIO = " & Codigo_Usuario & " AND DS_NR_SERIE IN (SELECT DS_NR_SERIE " &
                             "FROM DBO.SEL_CONSULTA_ESTOQUE_SERIES_REQUISICAO " &
                             "WHERE " & Ds_Filtro & " AND " &
                             "(SEL_CONSULTA_ESTOQUE_SERIES_REQUISICAO.DT_ATUALIZACAO > TMP_MATERIAIS_ESTOQUE_NUMEROS_SERIE.DT_ATUALIZACAO)" & " AND " &
@@ -303,7 +303,7 @@ Partial Module Procedures
 
             CnBanco.Execute("UPDATE DBO.TMP_MATERIAIS_ESTOQUE_NUMEROS_SERIE " &
                             "SET X_SAIU = 1 " &
-                            "WHERE DS_NR_SERIE IN (SELECT DS_NR_SERIE " &
+                            "WHERE CD_USUARIO = " & Codigo_Usuario & " AND DS_NR_SERIE IN (SELECT DS_NR_SERIE " &
                             "FROM DBO.SEL_CONSULTA_ESTOQUE_SERIES_ORDEM_PRODUCAO " &
                             "WHERE " & Ds_Filtro & " AND " &
                             "(SEL_CONSULTA_ESTOQUE_SERIES_ORDEM_PRODUCAO.DT_ATUALIZACAO > TMP_MATERIAIS_ESTOQUE_NUMEROS_SERIE.DT_ATUALIZACAO))")
@@ -316,7 +316,7 @@ Partial Module Procedures
             ' Service orders also count as an exit.
             CnBanco.Execute("UPDATE DBO.TMP_MATERIAIS_ESTOQUE_NUMEROS_SERIE " &
                             "SET X_SAIU = 1 " &
-                            "WHERE DS_NR_SERIE IN (SELECT DS_NR_SERIE " &
+                            "WHERE CD_USUARIO = " & Codigo_Usuario & " AND DS_NR_SERIE IN (SELECT DS_NR_SERIE " &
                             "FROM DBO.SEL_CONSULTA_ESTOQUE_SERIES_ORDEM_SERVICO " &
                             "WHERE " & Ds_Filtro & " AND " &
                             "(SEL_CONSULTA_ESTOQUE_SERIES_ORDEM_SERVICO.DT_ATUALIZACAO > TMP_MATERIAIS_ESTOQUE_NUMEROS_SERIE.DT_ATUALIZACAO))")
@@ -330,7 +330,7 @@ Partial Module Procedures
             ' overrides every exit flag set above.
             CnBanco.Execute("UPDATE DBO.TMP_MATERIAIS_ESTOQUE_NUMEROS_SERIE " &
                             "SET X_SAIU = 0 " &
-                            "WHERE DS_NR_SERIE IN (SELECT DS_NR_SERIE " &
+                            "WHERE CD_USUARIO = " & Codigo_Usuario & " AND DS_NR_SERIE IN (SELECT DS_NR_SERIE " &
                             "FROM DBO.SEL_CONSULTA_ESTOQUE_SERIES_NOTAS_EMITIDAS " &
                             "WHERE " & Ds_Filtro & " AND " &
                             "DS_ORIGEM = 'NFOE' AND " &
