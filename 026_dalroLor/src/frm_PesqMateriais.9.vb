@@ -231,28 +231,28 @@ Partial Public Class frm_PesqMateriais
             ' sources (NFE, NFOE, OPE) keep X_SAIU = 0. A new exit source needs both an INSERT
             ' above and an UPDATE here.
             CnBanco.Execute("UPDATE DBO.TMP_MATERIAIS_ESTOQUE_NUMEROS_SERIE " & _
-                            "SET X_SAIU = 1 WHERE DS_NR_SERIE IN " & _
+                            "SET X_SAIU = 1 WHERE CD_USUARIO = " & Codigo_Usuario & " AND DS_NR_SERIE IN " & _
                             "(SELECT DS_NR_SERIE FROM DBO.SEL_CONSULTA_ESTOQUE_SERIES_NOTAS_EMITIDAS_SAIDAS " & _
                             "WHERE " & sSQL_Criterio & " AND (CD_STATUS = 2))")  '' Saídas - Outras Notas Fiscais
 
             frm_Principal.st_Status.Text = "Aguarde... Atualizando Status Saídas - Notas Venda."
             System.Windows.Forms.Application.DoEvents()
             CnBanco.Execute("UPDATE DBO.TMP_MATERIAIS_ESTOQUE_NUMEROS_SERIE " & _
-                            "SET X_SAIU = 1 WHERE DS_NR_SERIE IN " & _
+                            "SET X_SAIU = 1 WHERE CD_USUARIO = " & Codigo_Usuario & " AND DS_NR_SERIE IN " & _
                             "(SELECT DS_NR_SERIE FROM DBO.SEL_CONSULTA_ESTOQUE_SERIES_NOTAS_FATURAMENTO " & _
                             "WHERE " & sSQL_Criterio & " AND (CD_STATUS = 2))")  '' Saídas - Notas Fiscais de Vendas / Prestação de Serviços
 
             frm_Principal.st_Status.Text = "Aguarde... Atualizando Status Saídas - Requisições."
             System.Windows.Forms.Application.DoEvents()
             CnBanco.Execute("UPDATE DBO.TMP_MATERIAIS_ESTOQUE_NUMEROS_SERIE " & _
-                            "SET X_SAIU = 1 WHERE DS_NR_SERIE IN " & _
+                            "SET X_SAIU = 1 WHERE CD_USUARIO = " & Codigo_Usuario & " AND DS_NR_SERIE IN " & _
                             "(SELECT DS_NR_SERIE FROM DBO.SEL_CONSULTA_ESTOQUE_SERIES_REQUISICAO " & _
                             "WHERE " & sSQL_Criterio & " AND (CD_STATUS = 2))")  '' Saídas - Requisições
 
             frm_Principal.st_Status.Text = "Aguarde... Atualizando Status Saídas - OP Consumo."
             System.Windows.Forms.Application.DoEvents()
             CnBanco.Execute("UPDATE DBO.TMP_MATERIAIS_ESTOQUE_NUMEROS_SERIE " & _
-                            "SET X_SAIU = 1 WHERE DS_NR_SERIE IN " & _
+                            "SET X_SAIU = 1 WHERE CD_USUARIO = " & Codigo_Usuario & " AND DS_NR_SERIE IN " & _
                             "(SELECT DS_NR_SERIE FROM DBO.SEL_CONSULTA_ESTOQUE_SERIES_ORDEM_PRODUCAO " & _
                             "WHERE " & sSQL_Criterio & " AND (CD_STATUS = 2))")  '' Saídas - Produto Aplicado em produção
             ' Filters on X_SAIU only after every UPDATE has run. The INSERTs never set X_SAIU, so
