@@ -128,14 +128,14 @@ Partial Public Class frm_Rel_Materiais
             Filtro = Filtro & " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             Filtrodois = Filtrodois & " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
 
-            ' A list such as "1;2" fails IsNumeric, so company and branch filter only when a
-            ' single number is entered. The fields below take a list whenever they are not blank.
-            If IsNumeric(ed_Empresa.Text) Then
+            ' Company, branch and the fields below take a list such as "1;2" whenever they are
+            ' not blank.
+            If Trim(ed_Empresa.Text) <> "" Then
                 Filtro = Filtro & " AND " & FiltroCodigos("CD_EMPRESA", ed_Empresa.Text)
                 Filtrodois = Filtrodois & " AND " & FiltroCodigos("CD_EMPRESA", ed_Empresa.Text)
             End If
 
-            If IsNumeric(ed_Filial.Text) Then
+            If Trim(ed_Filial.Text) <> "" Then
                 Filtro = Filtro & " AND " & FiltroCodigos("CD_FILIAL", ed_Filial.Text)
                 Filtrodois = Filtrodois & " AND " & FiltroCodigos("CD_FILIAL", ed_Filial.Text)
             End If
