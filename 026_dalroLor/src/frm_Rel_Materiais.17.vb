@@ -24,14 +24,14 @@ Partial Public Class frm_Rel_Materiais
             ' with " AND".
             Dim Filtro As String = "(CD_MATERIAL > 0)"
 
-            ' Non-numeric or empty codes add no clause, so all companies, branches or products are
-            ' included.
-            If IsNumeric(ed_Empresa.Text) Then
-                Filtro += " AND (CD_EMPRESA = " & ed_Empresa.Text & ")"
+            ' Company and branch take a list such as "1;2". Empty codes, or a non-numeric
+            ' product, add no clause, so all companies, branches or products are included.
+            If Trim(ed_Empresa.Text) <> "" Then
+                Filtro += " AND " & MontarFiltroCodigos("CD_EMPRESA", ed_Empresa.Text)
             End If
 
-            If IsNumeric(ed_Filial.Text) Then
-                Filtro += " AND (CD_FILIAL =" & ed_Filial.Text & ")"
+            If Trim(ed_Filial.Text) <> "" Then
+                Filtro += " AND " & MontarFiltroCodigos("CD_FILIAL", ed_Filial.Text)
             End If
 
             If IsNumeric(txt_Produto.Text) Then
