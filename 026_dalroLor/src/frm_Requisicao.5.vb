@@ -114,8 +114,8 @@ Partial Public Class frm_Requisicao
 
             Dim Rota_AFI_OT As String
 
-            ' This block runs after the required-field checks. Clearing marks on the two AFI/OT
-            ' boxes here also removes errors those checks set on the same boxes.
+            ' This block runs after the required-field checks. A box that is required and blank
+            ' keeps the mark those checks set on it.
             If Verifica_Dados_Adicionais_Filial() = True Then
                 Rota_AFI_OT = ""
                 Rota_AFI_OT = Verifica_OT_AFI()
@@ -126,15 +126,16 @@ Partial Public Class frm_Requisicao
                         If txt_OBS.Text.IndexOf(Mensagem_AFI_OT) < 0 Then txt_OBS.Text = txt_OBS.Text & " " & Mensagem_AFI_OT
 
                         ' For "N", both boxes are marked, so the summary check below stops the
-                        ' save. Any other non-blank route clears them and lets the save continue.
+                        ' save. Any other non-blank route clears them, except a required box left
+                        ' blank, and lets the save continue.
                         Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Nr_Controle, " Verificar Número de Controle - AFI .", ErrorIconAlignment.MiddleLeft)
                         Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Ordem_Trabalho, "Verificar Número Ordem de Trabalho.", ErrorIconAlignment.MiddleLeft)
                         MsgBox(Mensagem_AFI_OT, vbExclamation + vbOKOnly, My.Application.Info.Title)
                     Else
                         If txt_OBS.Text.IndexOf(Mensagem_AFI_OT) < 0 Then txt_OBS.Text = txt_OBS.Text & " " & Mensagem_AFI_OT
 
-                        Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Ordem_Trabalho, "", ErrorIconAlignment.MiddleLeft)
-                        Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Nr_Controle, "", ErrorIconAlignment.MiddleLeft)
+                        If Not (X_Obriga_OT And Trim(txt_Ordem_Trabalho.Text) = "") Then Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Ordem_Trabalho, "", ErrorIconAlignment.MiddleLeft)
+                        If Not (X_Obriga_AFI And Trim(txt_Nr_Controle.Text) = "") Then Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Nr_Controle, "", ErrorIconAlignment.MiddleLeft)
                         MsgBox(Mensagem_AFI_OT, vbExclamation + vbOKOnly, My.Application.Info.Title)
                     End If
                 End If
