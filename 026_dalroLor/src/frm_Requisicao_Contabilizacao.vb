@@ -1040,7 +1040,7 @@ Public Class frm_Requisicao_Contabilizacao
     ''' <summary>
     ''' Asks to save only for users with X_Alterar, and only while new or edit mode is active
     ''' (Editar off). Cancel keeps the form open. No clears the error marks so the check below does
-    ''' not block the close. After Yes, the form stays open if the save left errors.
+    ''' not block the close. After Yes, the form stays open if the save did not complete.
     ''' </summary>
     Private Sub frm_Requisicao_Contabilizacao_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
@@ -1059,6 +1059,10 @@ Public Class frm_Requisicao_Contabilizacao
                             If e.CloseReason = CloseReason.MdiFormClosing Then Dispose()
                         Case MsgBoxResult.Yes
                             Call Gravar(0)
+                            If btn_Salvar.Enabled = True Then
+                                e.Cancel = True
+                                Exit Sub
+                            End If
                     End Select
 
                 End If
