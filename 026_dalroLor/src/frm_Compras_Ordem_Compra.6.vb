@@ -118,8 +118,8 @@ Partial Public Class frm_Compras_Ordem_Compra
                 Dim Msg_Retorno As String = ""
                 Msg_Retorno = Verifica_OT_AFI()
                 ' An "N" result marks both AFI and work order fields, so the summary below blocks
-                ' the save. Any other non-empty result only warns and clears both errors, so
-                ' saving goes on.
+                ' the save. Any other non-empty result only warns and clears both errors, except
+                ' on a required field left blank, so saving goes on.
                 If Trim(Msg_Retorno) <> "" Then
                     If Msg_Retorno = "N" Then
                         ' The IndexOf test keeps repeated saves from appending the same message to
@@ -131,8 +131,8 @@ Partial Public Class frm_Compras_Ordem_Compra
                         MsgBox(Mensagem_AFI_OT, vbExclamation, My.Application.Info.Title)
                     Else
                         If txt_OBS.Text.IndexOf(Mensagem_AFI_OT) < 0 Then txt_OBS.Text = txt_OBS.Text & " " & Mensagem_AFI_OT
-                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Ordem_Trabalho, "", ErrorIconAlignment.MiddleLeft)
-                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Nr_Controle, "", ErrorIconAlignment.MiddleLeft)
+                        If Not (X_Obriga_OT And Trim(txt_Ordem_Trabalho.Text) = "") Then Call Provider_Erro(frm_Principal.ErrorProvider, txt_Ordem_Trabalho, "", ErrorIconAlignment.MiddleLeft)
+                        If Not (X_Obriga_AFI And Trim(txt_Nr_Controle.Text) = "") Then Call Provider_Erro(frm_Principal.ErrorProvider, txt_Nr_Controle, "", ErrorIconAlignment.MiddleLeft)
                         MsgBox(Mensagem_AFI_OT, vbExclamation, My.Application.Info.Title)
 
                     End If
