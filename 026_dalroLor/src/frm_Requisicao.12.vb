@@ -24,6 +24,11 @@ Partial Public Class frm_Requisicao
                             Exit Sub
                         Case MsgBoxResult.Yes
                             Gravar(0)
+                            ' A save that did not complete leaves Salvar on, and the form open.
+                            If btn_Salvar.Enabled = True Then
+                                e.Cancel = True
+                                Exit Sub
+                            End If
                         Case MsgBoxResult.No
                             frm_Principal.ErrorProvider.Clear()
                             ' The form is disposed here only when the main MDI window is closing.
@@ -33,8 +38,8 @@ Partial Public Class frm_Requisicao
                             End If
                     End Select
                 End If
-                ' This runs after any of the three answers. If fields are still flagged, the close
-                ' is cancelled, so a Yes whose save leaves errors keeps the window open.
+                ' This runs after No and after a Yes whose save completed. If fields are still
+                ' flagged, the close is cancelled.
                 e.Cancel = Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider)
             End If
         Catch ex As Exception
