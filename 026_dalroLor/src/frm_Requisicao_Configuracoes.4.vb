@@ -163,14 +163,18 @@ Partial Public Class frm_Requisicao_Configuracoes
                             Exit Sub
                         Case MsgBoxResult.Yes
                             Gravar(0)
+                            ' A save that did not complete leaves Salvar on, and the form open.
+                            If btn_Salvar.Enabled Then
+                                e.Cancel = True
+                                Exit Sub
+                            End If
                         Case MsgBoxResult.No
                             frm_Principal.ErrorProvider.Clear()
                             If (e.CloseReason = CloseReason.MdiFormClosing) Then MyBase.Dispose()
                         Case Else
                     End Select
                 End If
-                ' This runs after the prompt, so a save that still leaves errors on the provider
-                ' keeps the form open.
+                ' This runs after the prompt, so errors still on the provider keep the form open.
                 e.Cancel = Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider)
             End If
         Catch Excecao As Exception
