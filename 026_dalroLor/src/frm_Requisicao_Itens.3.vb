@@ -89,15 +89,15 @@ Partial Public Class frm_Requisicao_Itens
                     Ds_Estoque = Get_Estoque_Produto_Lotes(Me.txt_Produto.Text, Me.txt_Lote.Text, False)
                 End If
 
-                ' Starts from the typed quantity. Grid rows of the same product are added only
-                ' while the item is new (lbl_ID not numeric). When editing, only the typed
-                ' quantity counts.
+                ' Starts from the typed quantity. Grid rows of the same product are added; when
+                ' editing, the row of the item being edited is left out, since its typed quantity
+                ' replaces it.
                 Dim X_Estoque_Requisicoes As String = txt_NrQuantidade.Text
                 If Ds_Estoque.Tables.Count > 0 Then
                     If Ds_Estoque.Tables(0).Rows.Count > 0 Then
                         If dgv_Detalhamento.RowCount() > 0 Then
                             For i As Integer = 0 To dgv_Detalhamento.RowCount() - 1
-                                If Not IsNumeric(lbl_ID.Text) Then
+                                If Not IsNumeric(lbl_ID.Text) OrElse dgv_Detalhamento.Rows(i).Cells("CD_ITEM").Value <> ed_Item.Text Then
                                     ' A blank lot matches grid rows of every lot of the product. A
                                     ' given lot matches only rows with that lot.
                                     If dgv_Detalhamento.Rows(i).Cells("CD_MATERIAL").Value = txt_Produto.Text AndAlso (String.IsNullOrWhiteSpace(txt_Lote.Text) OrElse dgv_Detalhamento.Rows(i).Cells("CD_LOTE").Value = txt_Lote.Text) Then
