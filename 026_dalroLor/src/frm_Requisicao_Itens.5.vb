@@ -103,7 +103,7 @@ Partial Public Class frm_Requisicao_Itens
                     Me.dgv_Detalhamento.Columns("VL_UNITARIO").DefaultCellStyle.Format = "n" & Numero_Casas_Decimais_Vl_Unitario
                 End If
 
-                If IsNumeric(.Fields("CD_ALMOXARIFADO_PADRAO").Value) Then
+                If .RecordCount > 0 AndAlso IsNumeric(.Fields("CD_ALMOXARIFADO_PADRAO").Value) Then
                     Cod_Almoxarifado_Padrao = .Fields("CD_ALMOXARIFADO_PADRAO").Value
                     Ds_Almoxarifado_Padrao = .Fields("DS_ALMOXARIFADO_PADRAO").Value
                 End If
