@@ -315,16 +315,17 @@ Public Class frm_Requisicao_Itens_Numero_Serie
                     sSQL = String.Empty
                 End If
 
+                Dim Cd_Item As String = Me.lbl_Item.Text
                 If Not IsNumeric(Me.lbl_Item.Text) Then
                     .AddNew()
                     .Fields("CD_USUARIO").Value = Variaveis.Codigo_Usuario
-                    Me.lbl_Item.Text = Funcoes.Busca_MaxItem("CD_ITEM", "TBL_REQUISICAO_ITENS_NUMEROS_SERIE", "(CD_REQUISICAO = " & frm_Requisicao_Itens.ed_Requisicao.Text & ")" & _
+                    Cd_Item = Funcoes.Busca_MaxItem("CD_ITEM", "TBL_REQUISICAO_ITENS_NUMEROS_SERIE", "(CD_REQUISICAO = " & frm_Requisicao_Itens.ed_Requisicao.Text & ")" & _
                                                                                                               " AND (CD_ITEM_ORDEM = " & frm_Requisicao_Itens.ed_Item.Text & ")")
                 End If
 
                 .Fields("CD_REQUISICAO").Value = frm_Requisicao_Itens.ed_Requisicao.Text
                 .Fields("CD_USUARIOAT").Value = Variaveis.Codigo_Usuario
-                .Fields("CD_ITEM").Value = Me.lbl_Item.Text
+                .Fields("CD_ITEM").Value = Cd_Item
                 .Fields("CD_ITEM_ORDEM").Value = frm_Requisicao_Itens.ed_Item.Text
 
                 .Fields("CD_MATERIAL").Value = frm_Requisicao_Itens.txt_Produto.Text
@@ -340,6 +341,7 @@ Public Class frm_Requisicao_Itens_Numero_Serie
                 .Fields("DT_ATUALIZACAO").Value = Funcoes.Busca_DataHora_Servidor(4)
 
                 .Update()
+                Me.lbl_Item.Text = Cd_Item
             End With
 
             frm_Principal.st_Status.Text = "Gravação Concluída com Sucesso."
@@ -415,16 +417,17 @@ Public Class frm_Requisicao_Itens_Numero_Serie
                     sSQL = String.Empty
                 End If
 
+                Dim Cd_Item As String = Me.lbl_Item.Text
                 If Not IsNumeric(Me.lbl_Item.Text) Then
                     .AddNew()
                     .Fields("CD_USUARIO").Value = Variaveis.Codigo_Usuario
-                    Me.lbl_Item.Text = Funcoes.Busca_MaxItem("CD_ITEM", "TBL_REQUISICAO_ITENS_NUMEROS_SERIE", "(CD_REQUISICAO = " & frm_Requisicao_Itens.ed_Requisicao.Text & ")" & _
+                    Cd_Item = Funcoes.Busca_MaxItem("CD_ITEM", "TBL_REQUISICAO_ITENS_NUMEROS_SERIE", "(CD_REQUISICAO = " & frm_Requisicao_Itens.ed_Requisicao.Text & ")" & _
                                                                                                               " AND (CD_ITEM_ORDEM = " & frm_Requisicao_Itens.ed_Item.Text & ")")
                 End If
 
                 .Fields("CD_REQUISICAO").Value = frm_Requisicao_Itens.ed_Requisicao.Text
                 .Fields("CD_USUARIOAT").Value = Variaveis.Codigo_Usuario
-                .Fields("CD_ITEM").Value = Me.lbl_Item.Text
+                .Fields("CD_ITEM").Value = Cd_Item
                 .Fields("CD_ITEM_ORDEM").Value = frm_Requisicao_Itens.ed_Item.Text
 
                 .Fields("CD_MATERIAL").Value = frm_Requisicao_Itens.txt_Produto.Text
@@ -438,6 +441,7 @@ Public Class frm_Requisicao_Itens_Numero_Serie
                 .Fields("DT_ATUALIZACAO").Value = Funcoes.Busca_DataHora_Servidor(4)
 
                 .Update()
+                Me.lbl_Item.Text = Cd_Item
             End With
 
             frm_Principal.st_Status.Text = "Gravação Concluída com Sucesso."
@@ -781,7 +785,7 @@ Public Class frm_Requisicao_Itens_Numero_Serie
                 formClosingEventArgs.Cancel = Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider)
             End If
 
-            If TbPermissoes.Fields("X_Alterar").Value AndAlso btn_Editar.Enabled Then
+            If TbPermissoes.Fields("X_Alterar").Value AndAlso Not btn_Editar.Enabled Then
                 Select Case MsgBox(String.Format("{0} não salvo.{1}Salvar Registro?", Me.Text, vbCrLf), MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton3, My.Application.Info.Title)
                     Case MsgBoxResult.Cancel
                         formClosingEventArgs.Cancel = True
