@@ -11,6 +11,7 @@ Partial Public Class frm_Requisicao_Servicos
 
     Private Sub txt_Servico_Validating(sender As Object, e As CancelEventArgs)
 
+        Dim rc As Recordset = Nothing
         Try
 
             If txt_Servico.Text = "" Then
@@ -28,7 +29,7 @@ Partial Public Class frm_Requisicao_Servicos
                     ' DoEvents lets the status text repaint before the query blocks the UI thread.
                     Application.DoEvents()
 
-                    Dim rc As New Recordset
+                    rc = New Recordset
                     Dim Ssql As String
 
                     With rc
@@ -86,6 +87,8 @@ Partial Public Class frm_Requisicao_Servicos
         Catch Ex As Exception
             ' The method name is added so the error report shows which handler failed.
             Trata_Erros(Ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
+        Finally
+            Fechar_Recordset(rc)
         End Try
 
     End Sub
@@ -535,6 +538,7 @@ Partial Public Class frm_Requisicao_Servicos
 
     Private Sub txt_Tecnico_Validating(sender As Object, e As CancelEventArgs) Handles txt_Tecnico.Validating
 
+        Dim rc As Recordset = Nothing
         Try
             ' This runs before the txt_DescCampo check, so non-numeric text equal to txt_DescCampo
             ' also gets the required-code error.
@@ -552,7 +556,7 @@ Partial Public Class frm_Requisicao_Servicos
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Técnico."
                 Application.DoEvents()
 
-                Dim rc As New Recordset
+                rc = New Recordset
                 Dim Ssql As String
 
                 With rc
@@ -586,6 +590,8 @@ Partial Public Class frm_Requisicao_Servicos
             End If
         Catch Ex As Exception
             Trata_Erros(Ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
+        Finally
+            Fechar_Recordset(rc)
         End Try
 
     End Sub
