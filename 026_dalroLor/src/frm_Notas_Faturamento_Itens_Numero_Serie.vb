@@ -352,14 +352,15 @@ Public Class frm_Notas_Faturamento_Itens_Numero_Serie
                     Comando_Sql = String.Empty
                 End If
 
+                Dim Cd_Item As String = lbl_Item.Text
                 If Not IsNumeric(lbl_Item.Text) Then
                     .AddNew()
                     .Fields("CD_USUARIO").Value = Codigo_Usuario
 
                     If frm_Chamou = "frm_Notas_Faturamento" Then
-                        lbl_Item.Text = Busca_MaxItem("CD_ITEM", "TBL_NOTAS_FATURAMENTO_ITENS_NUMEROS_SERIE", "(CD_LANCAMENTO = " & itemNota.CodigoLancamento & ") AND (CD_ITEM_NF = " & itemNota.CodigoItem & ")")
+                        Cd_Item = Busca_MaxItem("CD_ITEM", "TBL_NOTAS_FATURAMENTO_ITENS_NUMEROS_SERIE", "(CD_LANCAMENTO = " & itemNota.CodigoLancamento & ") AND (CD_ITEM_NF = " & itemNota.CodigoItem & ")")
                     Else
-                        lbl_Item.Text = Busca_MaxItem("CD_ITEM", "TBL_NOTAS_FATURAMENTO_ITENS_NUMEROS_SERIE", "(CD_LANCAMENTO = " & CLng(frm_Notas_Faturamento_Itens.ed_Lancamento.Text) & ") AND (CD_ITEM_NF = " & CLng(frm_Notas_Faturamento_Itens.ed_Item.Text) & ")")
+                        Cd_Item = Busca_MaxItem("CD_ITEM", "TBL_NOTAS_FATURAMENTO_ITENS_NUMEROS_SERIE", "(CD_LANCAMENTO = " & CLng(frm_Notas_Faturamento_Itens.ed_Lancamento.Text) & ") AND (CD_ITEM_NF = " & CLng(frm_Notas_Faturamento_Itens.ed_Item.Text) & ")")
                     End If
 
                 End If
@@ -382,12 +383,13 @@ Public Class frm_Notas_Faturamento_Itens_Numero_Serie
                 End If
 
                 .Fields("CD_USUARIOAT").Value = Codigo_Usuario
-                .Fields("CD_ITEM").Value = CLng(lbl_Item.Text)
+                .Fields("CD_ITEM").Value = CLng(Cd_Item)
                 .Fields("DS_NR_SERIE").Value = txt_Serie.Text
                 .Fields("DS_OBS").Value = txt_OBS.Text
                 .Fields("DT_ATUALIZACAO").Value = Busca_DataHora_Servidor(4)
 
                 .Update()
+                lbl_Item.Text = Cd_Item
 
                 If _ehArmamento Then InserirNumeroSerieRegistroArmamento()
 

@@ -358,12 +358,13 @@ Public Class frm_Ordem_Producao_Consumo_Numero_Serie
                     Ds_Sql = String.Empty
                 End If
 
+                Dim Cd_Item As String = lbl_Item.Text
                 If IsNumeric(lbl_Item.Text) = False Then
                     .AddNew()
                     .Fields("CD_USUARIO").Value = Codigo_Usuario
                     ' Item numbers are scoped to the entry and its line (CD_ENTRADA, CD_ITEM_NF).
                     ' They are assigned only for rows not yet numbered.
-                    lbl_Item.Text = Busca_MaxItem("CD_ITEM", "TBL_ORDEM_PRODUCAO_CONSUMO_NUMEROS_SERIE", "(CD_ENTRADA = " & CLng(frm_Ordem_Producao_Consumo.ed_Entrada.Text) & ") AND (CD_ITEM_NF = " & CLng(frm_Ordem_Producao_Consumo.ed_Item.Text) & ")")
+                    Cd_Item = Busca_MaxItem("CD_ITEM", "TBL_ORDEM_PRODUCAO_CONSUMO_NUMEROS_SERIE", "(CD_ENTRADA = " & CLng(frm_Ordem_Producao_Consumo.ed_Entrada.Text) & ") AND (CD_ITEM_NF = " & CLng(frm_Ordem_Producao_Consumo.ed_Item.Text) & ")")
                 End If
 
                 ' All values below come from frm_Ordem_Producao_Consumo, which must stay loaded
@@ -372,7 +373,7 @@ Public Class frm_Ordem_Producao_Consumo_Numero_Serie
                 .Fields("CD_ENTRADA").Value = frm_Ordem_Producao_Consumo.ed_Entrada.Text
                 .Fields("CD_USUARIOAT").Value = Codigo_Usuario
 
-                .Fields("CD_ITEM").Value = lbl_Item.Text
+                .Fields("CD_ITEM").Value = Cd_Item
                 .Fields("CD_ITEM_NF").Value = frm_Ordem_Producao_Consumo.ed_Item.Text
                 .Fields("CD_MATERIAL").Value = frm_Ordem_Producao_Consumo.txt_Produto.Text
                 .Fields("DS_MATERIAL").Value = frm_Ordem_Producao_Consumo.lbl_Produto.Text
@@ -387,6 +388,7 @@ Public Class frm_Ordem_Producao_Consumo_Numero_Serie
                 .Fields("DT_ATUALIZACAO").Value = Busca_DataHora_Servidor(4)
 
                 .Update()
+                lbl_Item.Text = Cd_Item
             End With
             frm_Principal.st_Status.Text = "Gravação Concluída com Sucesso."
             If Not IsNumeric(lbl_ID.Text) Then

@@ -368,6 +368,7 @@ Public Class frm_Ordem_Producao_Produto_Produzido_Numero_Serie
                 End If
 
                 ' A missing item number marks a new row. Saved rows keep their number.
+                Dim Cd_Item As String = lbl_Item.Text
                 If Not (IsNumeric(lbl_Item.Text)) Then
                     .AddNew()
                     ' CD_USUARIO is set only on insert, while CD_USUARIOAT below is set on every
@@ -376,12 +377,12 @@ Public Class frm_Ordem_Producao_Produto_Produzido_Numero_Serie
 
                     ' The item number is looked up per entry and product item (CD_ENTRADA,
                     ' CD_ITEM_NF), not per entry alone.
-                    lbl_Item.Text = Busca_MaxItem("CD_ITEM", "TBL_ORDEM_PRODUCAO_PRODUTO_PRODUZIDO_NUMEROS_SERIE", "(CD_ENTRADA = " + Codigo_Numerico(frm_Ordem_Producao_Produto_Produzido.ed_Entrada.Text) + ") AND (CD_ITEM_NF = " + Codigo_Numerico(frm_Ordem_Producao_Produto_Produzido.ed_Item.Text) + ")")
+                    Cd_Item = Busca_MaxItem("CD_ITEM", "TBL_ORDEM_PRODUCAO_PRODUTO_PRODUZIDO_NUMEROS_SERIE", "(CD_ENTRADA = " + Codigo_Numerico(frm_Ordem_Producao_Produto_Produzido.ed_Entrada.Text) + ") AND (CD_ITEM_NF = " + Codigo_Numerico(frm_Ordem_Producao_Produto_Produzido.ed_Item.Text) + ")")
                 End If
 
                 .Fields("CD_ENTRADA").Value = frm_Ordem_Producao_Produto_Produzido.ed_Entrada.Text
                 .Fields("CD_USUARIOAT").Value = Codigo_Usuario
-                .Fields("CD_ITEM").Value = lbl_Item.Text
+                .Fields("CD_ITEM").Value = Cd_Item
                 .Fields("CD_ITEM_NF").Value = frm_Ordem_Producao_Produto_Produzido.ed_Item.Text
                 .Fields("CD_MATERIAL").Value = frm_Ordem_Producao_Produto_Produzido.txt_Produto.Text
                 .Fields("DS_MATERIAL").Value = frm_Ordem_Producao_Produto_Produzido.lbl_Produto.Text
@@ -392,6 +393,7 @@ Public Class frm_Ordem_Producao_Produto_Produzido_Numero_Serie
                 .Fields("DT_ATUALIZACAO").Value = Busca_DataHora_Servidor(4)
 
                 .Update()
+                lbl_Item.Text = Cd_Item
             End With
 
             frm_Principal.st_Status.Text = "Gravação Concluída com Sucesso."

@@ -266,14 +266,15 @@ Public Class frm_Ordem_Servico_Numero_Serie
                 ' A non-numeric item number means the record has never been saved. Only then is a
                 ' row added, the creating user stamped, and an item number taken within the same
                 ' order and order item.
+                Dim Cd_Item As String = lbl_Item.Text
                 If IsNumeric(lbl_Item.Text) = False Then
                     .AddNew()
                     .Fields("CD_USUARIO").Value = Codigo_Usuario
-                    lbl_Item.Text = Busca_MaxItem("CD_ITEM", "TBL_ORDEM_SERVICO_NUMEROS_SERIE", "(CD_ORDEM = " & CLng(frm_Ordem_Servico_Produtos.ed_Ordem.Text) & ") AND (CD_ITEM_ORDEM = " & CLng(frm_Ordem_Servico_Produtos.ed_Item.Text) & ")")
+                    Cd_Item = Busca_MaxItem("CD_ITEM", "TBL_ORDEM_SERVICO_NUMEROS_SERIE", "(CD_ORDEM = " & CLng(frm_Ordem_Servico_Produtos.ed_Ordem.Text) & ") AND (CD_ITEM_ORDEM = " & CLng(frm_Ordem_Servico_Produtos.ed_Item.Text) & ")")
                 End If
                 .Fields("CD_ORDEM").Value = frm_Ordem_Servico_Produtos.ed_Ordem.Text
                 .Fields("CD_USUARIOAT").Value = Codigo_Usuario
-                .Fields("CD_ITEM").Value = lbl_Item.Text
+                .Fields("CD_ITEM").Value = Cd_Item
                 .Fields("CD_ITEM_ORDEM").Value = frm_Ordem_Servico_Produtos.ed_Item.Text
                 .Fields("CD_MATERIAL").Value = frm_Ordem_Servico_Produtos.txt_Produto.Text
                 .Fields("DS_MATERIAL").Value = frm_Ordem_Servico_Produtos.lbl_Produto.Text
@@ -283,6 +284,7 @@ Public Class frm_Ordem_Servico_Numero_Serie
                 .Fields("DS_OBS").Value = txt_OBS.Text
                 .Fields("DT_ATUALIZACAO").Value = Busca_DataHora_Servidor(4)
                 .Update()
+                lbl_Item.Text = Cd_Item
             End With
             frm_Principal.st_Status.Text = "Gravação Concluída com Sucesso."
             ' The identity is read only for a row inserted in this call. An edited row keeps the

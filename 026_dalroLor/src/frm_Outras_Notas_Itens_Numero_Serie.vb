@@ -407,14 +407,15 @@ Public Class frm_Outras_Notas_Itens_Numero_Serie
                     .Open("SELECT * FROM DBO.TBL_NOTAS_EMITIDAS_ITENS_NUMEROS_SERIE WHERE (CD_NOTA = 0)", , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockPessimistic)
                 End If
 
-                ' lbl_Item must be filled before the field assignments below, which read it into
-                ' CD_ITEM. Busca_MaxItem is scoped to this note and this note item only.
+                ' The item number must be taken before the field assignments below, which write it
+                ' into CD_ITEM. Busca_MaxItem is scoped to this note and this note item only.
+                Dim Cd_Item As String = lbl_Item.Text
                 If Not IsNumeric(lbl_Item.Text) Then
                     .AddNew()
                     .Fields("CD_USUARIO").Value = Codigo_Usuario
                     .Fields("CD_ITEM_NF").Value = frm_Outras_Notas_Itens.ed_Item.Text
 
-                    lbl_Item.Text = Busca_MaxItem("CD_ITEM", "TBL_NOTAS_EMITIDAS_ITENS_NUMEROS_SERIE", "(CD_NOTA = " & CLng(frm_Outras_Notas_Itens.ed_Nota.Text) &
+                    Cd_Item = Busca_MaxItem("CD_ITEM", "TBL_NOTAS_EMITIDAS_ITENS_NUMEROS_SERIE", "(CD_NOTA = " & CLng(frm_Outras_Notas_Itens.ed_Nota.Text) &
                                                   ") AND (CD_ITEM_NF = " & CLng(frm_Outras_Notas_Itens.ed_Item.Text) & ")")
                 End If
 
@@ -422,7 +423,7 @@ Public Class frm_Outras_Notas_Itens_Numero_Serie
                 ' edited row also takes the item's current product, unit and quantity.
                 .Fields("CD_NOTA").Value = frm_Outras_Notas_Itens.ed_Nota.Text
                 .Fields("CD_USUARIOAT").Value = Codigo_Usuario
-                .Fields("CD_ITEM").Value = lbl_Item.Text
+                .Fields("CD_ITEM").Value = Cd_Item
                 .Fields("CD_MATERIAL").Value = frm_Outras_Notas_Itens.txt_Produto.Text
                 .Fields("DS_MATERIAL").Value = frm_Outras_Notas_Itens.lbl_Produto.Text
                 .Fields("DS_UNIDADE").Value = frm_Outras_Notas_Itens.lbl_Unidade.Text.Trim
@@ -433,6 +434,7 @@ Public Class frm_Outras_Notas_Itens_Numero_Serie
                 .Fields("DT_ATUALIZACAO").Value = Busca_DataHora_Servidor(4)
 
                 .Update()
+                lbl_Item.Text = Cd_Item
             End With
 
             frm_Principal.st_Status.Text = "Gravação Concluída com Sucesso."

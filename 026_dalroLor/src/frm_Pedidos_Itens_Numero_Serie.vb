@@ -450,17 +450,18 @@ Public Class frm_Pedidos_Itens_Numero_Serie
                 ' lbl_Item. The new row gets its CD_ITEM from the rows already stored for this
                 ' order and order item. The creating user is set only here, while CD_USUARIOAT is
                 ' written on every save.
+                Dim Cd_Item As String = lbl_Item.Text
                 If Not IsNumeric(lbl_Item.Text) Then
                     .AddNew()
                     .Fields("CD_USUARIO").Value = Codigo_Usuario
-                    lbl_Item.Text = Busca_MaxItem("CD_ITEM", "TBL_PEDIDOS_ITENS_NUMEROS_SERIE", "(CD_PEDIDO = " & CLng(frm_Pedidos_Itens.ed_Pedido.Text) & ") AND (CD_ITEM_PEDIDO = " & CLng(frm_Pedidos_Itens.ed_Item.Text) & ")")
+                    Cd_Item = Busca_MaxItem("CD_ITEM", "TBL_PEDIDOS_ITENS_NUMEROS_SERIE", "(CD_PEDIDO = " & CLng(frm_Pedidos_Itens.ed_Pedido.Text) & ") AND (CD_ITEM_PEDIDO = " & CLng(frm_Pedidos_Itens.ed_Item.Text) & ")")
                 End If
 
                 ' Order, order item and product data are copied from frm_Pedidos_Itens on every
                 ' save, so that form must stay open with these fields filled.
                 .Fields("CD_PEDIDO").Value = frm_Pedidos_Itens.ed_Pedido.Text
                 .Fields("CD_USUARIOAT").Value = Codigo_Usuario
-                .Fields("CD_ITEM").Value = lbl_Item.Text
+                .Fields("CD_ITEM").Value = Cd_Item
                 .Fields("CD_ITEM_PEDIDO").Value = frm_Pedidos_Itens.ed_Item.Text
                 .Fields("CD_MATERIAL").Value = frm_Pedidos_Itens.txt_Produto.Text
 
@@ -474,6 +475,7 @@ Public Class frm_Pedidos_Itens_Numero_Serie
                 ' The update time comes from the server, not the workstation clock.
                 .Fields("DT_ATUALIZACAO").Value = Busca_DataHora_Servidor(4)
                 .Update()
+                lbl_Item.Text = Cd_Item
             End With
             ' =========================================================================================================
             frm_Principal.st_Status.Text = "Gravação Concluída com Sucesso."
