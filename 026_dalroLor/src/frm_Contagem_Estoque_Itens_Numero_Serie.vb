@@ -166,7 +166,7 @@ Public Class frm_Contagem_Estoque_Itens_Numero_Serie
 
             End If
 
-            If ((_alterar) And (btn_Editar.Enabled)) Then
+            If ((_alterar) And (Not btn_Editar.Enabled)) Then
 
                 Select Case MsgBox($"{Text} não salvo.{vbNewLine}Salvar Registro?",
                      vbQuestion + vbYesNoCancel + vbDefaultButton3, My.Application.Info.Title)

@@ -116,7 +116,7 @@ Public Class frm_Transferencia_Almoxarifado_Numero_Serie
             If _alterar Then formClosingEventArgs.Cancel = Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider)
 
             ' Cancel keeps the form open, Yes saves first, and No drops the pending error icons.
-            If _alterar And btn_Editar.Enabled Then
+            If _alterar And Not btn_Editar.Enabled Then
                 Select Case MsgBox(String.Format("{0} não salvo.{1}Salvar Registro?", Text, vbNewLine), MsgBoxStyle.Question + MsgBoxStyle.YesNoCancel + MsgBoxStyle.DefaultButton3, My.Application.Info.Title)
                     Case MsgBoxResult.Cancel
                         formClosingEventArgs.Cancel = True
