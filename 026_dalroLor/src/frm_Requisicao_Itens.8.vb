@@ -109,6 +109,7 @@ Partial Public Class frm_Requisicao_Itens
     End Sub
 
     Private Sub txt_TabelaContabil_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_TabelaContabil.Validating
+        Dim rsn As ADODB.Recordset = Nothing
         Try
 
             If txt_TabelaContabil.Text = Variaveis.txt_DescCampo Then
@@ -119,7 +120,7 @@ Partial Public Class frm_Requisicao_Itens
 
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela Contábil."
                 Application.DoEvents()
-                Dim rsn As New ADODB.Recordset
+                rsn = New ADODB.Recordset
                 Dim sSQL_Busca As String
 
                 With rsn
@@ -153,6 +154,8 @@ Partial Public Class frm_Requisicao_Itens
             End If
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+        Finally
+            Fechar_Recordset(rsn)
         End Try
     End Sub
 
