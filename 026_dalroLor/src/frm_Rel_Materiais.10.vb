@@ -85,36 +85,36 @@ Partial Public Class frm_Rel_Materiais
                 WHR_Filtrar = String.Format(" {0} AND (DBO.TBL_MATERIAIS_KARDEX_ESTOQUE.CD_EMPRESA = {1})", WHR_Filtrar, Replace(Regex.Replace(ed_Empresa.Text, "[^0-9;]", "").Trim(";"c), ";", " OR DBO.TBL_MATERIAIS_KARDEX_ESTOQUE.CD_EMPRESA = "))
             End If
 
-            If Not String.IsNullOrWhiteSpace(Trim(ed_Filial.Text)) Then
-                WHR_Filtrar = String.Format(" {0} AND (DBO.TBL_MATERIAIS_KARDEX_ESTOQUE.CD_FILIAL = {1})", WHR_Filtrar, Replace(Regex.Replace(ed_Filial.Text, "[^0-9;]", ""), ";", " OR DBO.TBL_MATERIAIS_KARDEX_ESTOQUE.CD_FILIAL = "))
+            If Not String.IsNullOrWhiteSpace(Regex.Replace(ed_Filial.Text, "[^0-9;]", "").Trim(";"c)) Then
+                WHR_Filtrar = String.Format(" {0} AND (DBO.TBL_MATERIAIS_KARDEX_ESTOQUE.CD_FILIAL = {1})", WHR_Filtrar, Replace(Regex.Replace(ed_Filial.Text, "[^0-9;]", "").Trim(";"c), ";", " OR DBO.TBL_MATERIAIS_KARDEX_ESTOQUE.CD_FILIAL = "))
             End If
 
-            If Not String.IsNullOrWhiteSpace(Trim(txt_Produto.Text)) Then
-                WHR_Filtrar = String.Format(" {0} AND (DBO.TBL_MATERIAIS.CD_MATERIAL = {1})", WHR_Filtrar, Replace(Regex.Replace(txt_Produto.Text, "[^0-9;]", ""), ";", " OR DBO.TBL_MATERIAIS.CD_MATERIAL = "))
+            If Not String.IsNullOrWhiteSpace(Regex.Replace(txt_Produto.Text, "[^0-9;]", "").Trim(";"c)) Then
+                WHR_Filtrar = String.Format(" {0} AND (DBO.TBL_MATERIAIS.CD_MATERIAL = {1})", WHR_Filtrar, Replace(Regex.Replace(txt_Produto.Text, "[^0-9;]", "").Trim(";"c), ";", " OR DBO.TBL_MATERIAIS.CD_MATERIAL = "))
             End If
 
-            If Not String.IsNullOrWhiteSpace(Trim(txt_SubGrupo.Text)) Then
-                WHR_Filtrar = String.Format(" {0} AND (DBO.TBL_MATERIAIS_SUBGRUPO.CD_SUBGRUPO = {1})", WHR_Filtrar, Replace(Regex.Replace(txt_SubGrupo.Text, "[^0-9;]", ""), ";", " OR DBO.TBL_MATERIAIS_SUBGRUPO.CD_SUBGRUPO = "))
+            If Not String.IsNullOrWhiteSpace(Regex.Replace(txt_SubGrupo.Text, "[^0-9;]", "").Trim(";"c)) Then
+                WHR_Filtrar = String.Format(" {0} AND (DBO.TBL_MATERIAIS_SUBGRUPO.CD_SUBGRUPO = {1})", WHR_Filtrar, Replace(Regex.Replace(txt_SubGrupo.Text, "[^0-9;]", "").Trim(";"c), ";", " OR DBO.TBL_MATERIAIS_SUBGRUPO.CD_SUBGRUPO = "))
             End If
 
-            If Not String.IsNullOrWhiteSpace(Trim(txt_Grupo.Text)) Then
-                WHR_Filtrar = String.Format(" {0} AND (DBO.TBL_MATERIAIS_GRUPO.CD_GRUPO = {1})", WHR_Filtrar, Replace(Regex.Replace(txt_Grupo.Text, "[^0-9;]", ""), ";", " OR DBO.TBL_MATERIAIS_GRUPO.CD_GRUPO = "))
+            If Not String.IsNullOrWhiteSpace(Regex.Replace(txt_Grupo.Text, "[^0-9;]", "").Trim(";"c)) Then
+                WHR_Filtrar = String.Format(" {0} AND (DBO.TBL_MATERIAIS_GRUPO.CD_GRUPO = {1})", WHR_Filtrar, Replace(Regex.Replace(txt_Grupo.Text, "[^0-9;]", "").Trim(";"c), ";", " OR DBO.TBL_MATERIAIS_GRUPO.CD_GRUPO = "))
             End If
 
-            If Not String.IsNullOrWhiteSpace(Trim(txt_Marca.Text)) Then
-                WHR_Filtrar = String.Format(" {0} AND (DBO.TBL_MATERIAIS.CD_MARCA = {1})", WHR_Filtrar, Replace(Regex.Replace(txt_Marca.Text, "[^0-9;]", ""), ";", " OR DBO.TBL_MATERIAIS.CD_MARCA = "))
+            If Not String.IsNullOrWhiteSpace(Regex.Replace(txt_Marca.Text, "[^0-9;]", "").Trim(";"c)) Then
+                WHR_Filtrar = String.Format(" {0} AND (DBO.TBL_MATERIAIS.CD_MARCA = {1})", WHR_Filtrar, Replace(Regex.Replace(txt_Marca.Text, "[^0-9;]", "").Trim(";"c), ";", " OR DBO.TBL_MATERIAIS.CD_MARCA = "))
             End If
 
-            If Not String.IsNullOrWhiteSpace(Trim(txt_Classificacao.Text)) Then
-                WHR_Filtrar = String.Format(" {0} AND (DBO.TBL_MATERIAIS.CD_CLASSIFICACAO = {1})", WHR_Filtrar, Replace(Regex.Replace(txt_Classificacao.Text, "[^0-9;]", ""), ";", " OR DBO.TBL_MATERIAIS.CD_CLASSIFICACAO = "))
+            If Not String.IsNullOrWhiteSpace(Regex.Replace(txt_Classificacao.Text, "[^0-9;]", "").Trim(";"c)) Then
+                WHR_Filtrar = String.Format(" {0} AND (DBO.TBL_MATERIAIS.CD_CLASSIFICACAO = {1})", WHR_Filtrar, Replace(Regex.Replace(txt_Classificacao.Text, "[^0-9;]", "").Trim(";"c), ";", " OR DBO.TBL_MATERIAIS.CD_CLASSIFICACAO = "))
             End If
 
-            If Not String.IsNullOrWhiteSpace(Trim(txt_Entidade.Text)) Then
-                WHR_Filtrar = String.Format(" {0} AND (DBO.TBL_MATERIAIS.CD_FORNECEDOR = {1})", WHR_Filtrar, Replace(Regex.Replace(txt_Entidade.Text, "[^0-9;]", ""), ";", " OR DBO.TBL_MATERIAIS.CD_FORNECEDOR = "))
+            If Not String.IsNullOrWhiteSpace(Regex.Replace(txt_Entidade.Text, "[^0-9;]", "").Trim(";"c)) Then
+                WHR_Filtrar = String.Format(" {0} AND (DBO.TBL_MATERIAIS.CD_FORNECEDOR = {1})", WHR_Filtrar, Replace(Regex.Replace(txt_Entidade.Text, "[^0-9;]", "").Trim(";"c), ";", " OR DBO.TBL_MATERIAIS.CD_FORNECEDOR = "))
             End If
 
-            If Not String.IsNullOrWhiteSpace(Trim(txt_Localizacao_Estoque_Cadastro.Text)) Then
-                WHR_Filtrar = String.Format(" {0} AND (DBO.TBL_MATERIAIS.CD_LOCALIZACAO_ESTOQUE_CADASTRO = {1})", WHR_Filtrar, Replace(Regex.Replace(txt_Localizacao_Estoque_Cadastro.Text, "[^0-9;]", ""), ";", " OR DBO.TBL_MATERIAIS.CD_LOCALIZACAO_ESTOQUE_CADASTRO = "))
+            If Not String.IsNullOrWhiteSpace(Regex.Replace(txt_Localizacao_Estoque_Cadastro.Text, "[^0-9;]", "").Trim(";"c)) Then
+                WHR_Filtrar = String.Format(" {0} AND (DBO.TBL_MATERIAIS.CD_LOCALIZACAO_ESTOQUE_CADASTRO = {1})", WHR_Filtrar, Replace(Regex.Replace(txt_Localizacao_Estoque_Cadastro.Text, "[^0-9;]", "").Trim(";"c), ";", " OR DBO.TBL_MATERIAIS.CD_LOCALIZACAO_ESTOQUE_CADASTRO = "))
             End If
 
             If Not String.IsNullOrWhiteSpace(Trim(txt_Tipo_Item.Text)) Then
