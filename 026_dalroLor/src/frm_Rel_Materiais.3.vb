@@ -56,13 +56,13 @@ Partial Public Class frm_Rel_Materiais
 
         ' Product and subgroup are not added to wherePeriodoFiltrado, because that subquery is
         ' already tied to the outer row by CD_MATERIAL and CD_ENTIDADE.
-        If Not txt_Produto.Text.Trim.Equals("") Then
+        If ObterCodigos(txt_Produto.Text).Length > 0 Then
             Dim produtos = ObterCodigos(txt_Produto.Text)
             where.Append(String.Format(" AND (CONTROLE_ENTREGAS.CD_MATERIAL = {0})", String.Join(" OR CONTROLE_ENTREGAS.CD_MATERIAL = ", produtos)))
             whereSaldoAnterior.Append(String.Format(" AND (CONTROLE_ENTREGAS_ANTERIORES.CD_MATERIAL = {0})", String.Join(" OR CONTROLE_ENTREGAS_ANTERIORES.CD_MATERIAL = ", produtos)))
         End If
 
-        If Not txt_SubGrupo.Text.Trim.Equals("") Then
+        If ObterCodigos(txt_SubGrupo.Text).Length > 0 Then
             Dim subgrupos = ObterCodigos(txt_SubGrupo.Text)
             ' The subgroup lives on the materials table, so each level names its own materials
             ' alias: MATERIAIS here and MATERIAIS_ENTREGAS_ANTERIORES in the balance subquery.
@@ -70,7 +70,7 @@ Partial Public Class frm_Rel_Materiais
             whereSaldoAnterior.Append(String.Format(" AND (MATERIAIS_ENTREGAS_ANTERIORES.CD_SUBGRUPO = {0})", String.Join(" OR MATERIAIS_ENTREGAS_ANTERIORES.CD_SUBGRUPO = ", subgrupos)))
         End If
 
-        If Not txt_Entidade.Text.Trim.Equals("") Then
+        If ObterCodigos(txt_Entidade.Text).Length > 0 Then
             Dim entidades = ObterCodigos(txt_Entidade.Text)
             where.Append(String.Format(" AND (CONTROLE_ENTREGAS.CD_ENTIDADE = {0})", String.Join(" OR CONTROLE_ENTREGAS.CD_ENTIDADE = ", entidades)))
             whereSaldoAnterior.Append(String.Format(" AND (CONTROLE_ENTREGAS_ANTERIORES.CD_ENTIDADE = {0})", String.Join(" OR CONTROLE_ENTREGAS_ANTERIORES.CD_ENTIDADE = ", entidades)))
