@@ -197,22 +197,21 @@ Partial Public Class frm_Rel_Materiais
                 Filtro = Filtro & " AND ({SEL_MATERIAIS_AGROTOXICOS.CD_MATERIAL} = " & Replace(Lista_Codigos(txt_Produto.Text), ";", " OR {SEL_MATERIAIS_AGROTOXICOS.CD_MATERIAL} = ") & ")"
             End If
 
-            ' A list such as "3;5" fails IsNumeric, so group, subgroup, brand and classification
-            ' filter only when a single code is typed. Otherwise the field is ignored.
-            If IsNumeric(txt_Grupo.Text) Then
-                Filtro = Filtro & " AND ({SEL_MATERIAIS_AGROTOXICOS.CD_GRUPO} = " & Replace(txt_Grupo.Text, ";", " OR {SEL_MATERIAIS_AGROTOXICOS.CD_GRUPO} = ") & ")"
+            ' Group, subgroup, brand and classification take a list such as "3;5" the same way.
+            If Trim(txt_Grupo.Text) <> "" Then
+                Filtro = Filtro & " AND ({SEL_MATERIAIS_AGROTOXICOS.CD_GRUPO} = " & Replace(Lista_Codigos(txt_Grupo.Text), ";", " OR {SEL_MATERIAIS_AGROTOXICOS.CD_GRUPO} = ") & ")"
             End If
 
-            If IsNumeric(txt_SubGrupo.Text) Then
-                Filtro = Filtro & " AND ({SEL_MATERIAIS_AGROTOXICOS.CD_SUBGRUPO} = " & Replace(txt_SubGrupo.Text, ";", " OR {SEL_MATERIAIS_AGROTOXICOS.CD_SUBGRUPO} = ") & ")"
+            If Trim(txt_SubGrupo.Text) <> "" Then
+                Filtro = Filtro & " AND ({SEL_MATERIAIS_AGROTOXICOS.CD_SUBGRUPO} = " & Replace(Lista_Codigos(txt_SubGrupo.Text), ";", " OR {SEL_MATERIAIS_AGROTOXICOS.CD_SUBGRUPO} = ") & ")"
             End If
 
-            If IsNumeric(txt_Marca.Text) Then
-                Filtro = Filtro & " AND ({SEL_MATERIAIS_AGROTOXICOS.CD_MARCA} = " & Replace(txt_Marca.Text, ";", " OR {SEL_MATERIAIS_AGROTOXICOS.CD_MARCA} = ") & ")"
+            If Trim(txt_Marca.Text) <> "" Then
+                Filtro = Filtro & " AND ({SEL_MATERIAIS_AGROTOXICOS.CD_MARCA} = " & Replace(Lista_Codigos(txt_Marca.Text), ";", " OR {SEL_MATERIAIS_AGROTOXICOS.CD_MARCA} = ") & ")"
             End If
 
-            If IsNumeric(txt_Classificacao.Text) Then
-                Filtro = Filtro & " AND ({SEL_MATERIAIS_AGROTOXICOS.CD_CLASSIFICACAO} = " & Replace(txt_Classificacao.Text, ";", " OR {SEL_MATERIAIS_AGROTOXICOS.CD_CLASSIFICACAO} = ") & ")"
+            If Trim(txt_Classificacao.Text) <> "" Then
+                Filtro = Filtro & " AND ({SEL_MATERIAIS_AGROTOXICOS.CD_CLASSIFICACAO} = " & Replace(Lista_Codigos(txt_Classificacao.Text), ";", " OR {SEL_MATERIAIS_AGROTOXICOS.CD_CLASSIFICACAO} = ") & ")"
             End If
 
             Filtro = Filtro & ObterFiltroMaterialFilialRelatorio("SEL_MATERIAIS_AGROTOXICOS")
