@@ -224,7 +224,7 @@ Partial Public Class frm_Rel_Faturamento
                         InserirDadosTmpRelatorioCarteiraProduto(SqlWhereItem)
                     End If
 
-                    If Trim(txt_Servico.Text) <> "" Or Trim(txt_Produto.Text) = "" Then
+                    If Trim(txt_Servico.Text) <> "" Or (Trim(txt_Produto.Text) = "" AndAlso cmb_Data_Filtrar.SelectedIndex <> 3) Then
                         frm_Principal.st_Status.Text = "Aguarde... Gerando Dados Serviços."
                         Application.DoEvents()
                         InserirDadosTmpRelatorioCarteiraServico(SqlWhereServico)
