@@ -405,6 +405,7 @@ Partial Public Class frm_Rel_Faturamento
         Catch ex As Exception
 
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            e.Cancel = True
 
         End Try
 
@@ -525,6 +526,7 @@ Partial Public Class frm_Rel_Faturamento
         Catch ex As Exception
 
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            e.Cancel = True
 
         End Try
 
@@ -640,6 +642,7 @@ Partial Public Class frm_Rel_Faturamento
         Catch ex As Exception
 
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            e.Cancel = True
 
         End Try
 

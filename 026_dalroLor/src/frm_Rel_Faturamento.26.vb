@@ -70,6 +70,7 @@ Partial Public Class frm_Rel_Faturamento
 
         Catch ex As System.Exception
             Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            e.Cancel = True
         End Try
     End Sub
     Private Sub btn_Entidade_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Entidade.Click
@@ -259,6 +260,7 @@ Partial Public Class frm_Rel_Faturamento
 
         Catch ex As System.Exception
             Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            e.Cancel = True
         End Try
     End Sub
     Private Sub btn_Carteira_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Carteira.Click
@@ -348,6 +350,7 @@ Partial Public Class frm_Rel_Faturamento
 
         Catch ex As System.Exception
             Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            e.Cancel = True
         End Try
     End Sub
     Private Sub btn_FrPagto_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_FrPagto.Click
@@ -422,6 +425,7 @@ Partial Public Class frm_Rel_Faturamento
 
         Catch ex As System.Exception
             Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            e.Cancel = True
         End Try
     End Sub
     Private Sub btn_Transportador_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Transportador.Click
@@ -516,6 +520,7 @@ Partial Public Class frm_Rel_Faturamento
 
         Catch ex As System.Exception
             Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            e.Cancel = True
         End Try
     End Sub
 

@@ -108,6 +108,7 @@ Partial Public Class frm_Rel_Faturamento
 
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
+            e.Cancel = True
         End Try
 
     End Sub
@@ -218,6 +219,7 @@ Partial Public Class frm_Rel_Faturamento
 
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
+            e.Cancel = True
         End Try
 
     End Sub
@@ -301,6 +303,7 @@ Partial Public Class frm_Rel_Faturamento
 
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
+            e.Cancel = True
         End Try
 
     End Sub
@@ -384,6 +387,7 @@ Partial Public Class frm_Rel_Faturamento
 
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
+            e.Cancel = True
         End Try
 
     End Sub
@@ -466,6 +470,7 @@ Partial Public Class frm_Rel_Faturamento
 
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
+            e.Cancel = True
         End Try
     End Sub
     Private Sub btn_Cidade_Click(sender As Object, e As EventArgs) Handles btn_Cidade.Click
@@ -548,6 +553,7 @@ Partial Public Class frm_Rel_Faturamento
 
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
+            e.Cancel = True
         End Try
 
     End Sub

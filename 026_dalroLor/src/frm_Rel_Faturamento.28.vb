@@ -223,6 +223,7 @@ Partial Public Class frm_Rel_Faturamento
 
         Catch ex As Exception
             Call Trata_Erros(ex.Message + vbCrLf + "Natureza do Evento: " + System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
+            e.Cancel = True
         End Try
 
     End Sub
@@ -463,6 +464,7 @@ Partial Public Class frm_Rel_Faturamento
 
         Catch ex As Exception
             Call Trata_Erros(ex.Message + vbCrLf + "Natureza do Evento: " + System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
+            e.Cancel = True
         End Try
     End Sub
 
@@ -564,6 +566,7 @@ Partial Public Class frm_Rel_Faturamento
 
         Catch ex As Exception
             Call Trata_Erros(ex.Message + vbCrLf + "Natureza do Evento: " + System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
+            e.Cancel = True
         End Try
     End Sub
 

@@ -68,6 +68,7 @@ Partial Public Class frm_Rel_Faturamento
 
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            e.Cancel = True
         End Try
     End Sub
 
@@ -163,6 +164,7 @@ Partial Public Class frm_Rel_Faturamento
             End If
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            e.Cancel = True
         End Try
     End Sub
 
@@ -251,6 +253,7 @@ Partial Public Class frm_Rel_Faturamento
             End If
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            e.Cancel = True
         End Try
     End Sub
 
@@ -355,6 +358,7 @@ Partial Public Class frm_Rel_Faturamento
             End If
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            e.Cancel = True
         End Try
     End Sub
 
@@ -471,6 +475,7 @@ Partial Public Class frm_Rel_Faturamento
 
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            e.Cancel = True
         End Try
     End Sub
 

@@ -65,10 +65,11 @@ Partial Public Class frm_Rel_Faturamento
             End If
 
         Catch ex As Exception
-            ' An exception lands here with e.Cancel still False, so a failed lookup does not hold
-            ' focus in the box.
+            ' An exception cancels validation, so focus stays in the box until the code can be
+            ' checked.
             Fechar_Recordset(Rst_Pesq)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            e.Cancel = True
         End Try
     End Sub
 
@@ -186,6 +187,7 @@ Partial Public Class frm_Rel_Faturamento
         Catch ex As Exception
             Fechar_Recordset(Rst_Pesq)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            e.Cancel = True
 
         End Try
     End Sub
@@ -275,6 +277,7 @@ Partial Public Class frm_Rel_Faturamento
         Catch ex As Exception
             Fechar_Recordset(Rst_Pesq)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            e.Cancel = True
 
         End Try
     End Sub
@@ -357,6 +360,7 @@ Partial Public Class frm_Rel_Faturamento
         Catch ex As Exception
             Fechar_Recordset(Rst_Pesq)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            e.Cancel = True
 
         End Try
     End Sub
@@ -440,6 +444,7 @@ Partial Public Class frm_Rel_Faturamento
         Catch ex As Exception
             Fechar_Recordset(Rst_Pesq)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            e.Cancel = True
 
         End Try
     End Sub
@@ -519,6 +524,7 @@ Partial Public Class frm_Rel_Faturamento
         Catch ex As Exception
             Fechar_Recordset(Rst_Pesq)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            e.Cancel = True
         End Try
     End Sub
 

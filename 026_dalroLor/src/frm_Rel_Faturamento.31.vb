@@ -104,6 +104,7 @@ Partial Public Class frm_Rel_Faturamento
         Catch ex As Exception
 
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            e.Cancel = True
 
         End Try
 
@@ -232,6 +233,7 @@ Partial Public Class frm_Rel_Faturamento
         Catch ex As Exception
 
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            e.Cancel = True
 
         End Try
 
@@ -355,6 +357,7 @@ Partial Public Class frm_Rel_Faturamento
         Catch ex As Exception
 
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            e.Cancel = True
 
         End Try
 
@@ -569,6 +572,7 @@ Partial Public Class frm_Rel_Faturamento
         Catch ex As Exception
 
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            e.Cancel = True
 
         End Try
 
@@ -694,6 +698,7 @@ Partial Public Class frm_Rel_Faturamento
         Catch ex As Exception
 
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            e.Cancel = True
 
         End Try
 

@@ -48,6 +48,7 @@ Partial Public Class frm_Rel_Faturamento
         Catch ex As Exception
             ' The handler's name is appended so the logged error shows which event failed.
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
+            e.Cancel = True
         End Try
     End Sub
 
@@ -164,6 +165,7 @@ Partial Public Class frm_Rel_Faturamento
 
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
+            e.Cancel = True
         End Try
     End Sub
 
@@ -267,6 +269,7 @@ Partial Public Class frm_Rel_Faturamento
             End If
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
+            e.Cancel = True
         End Try
     End Sub
 
@@ -339,6 +342,7 @@ Partial Public Class frm_Rel_Faturamento
             End If
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
+            e.Cancel = True
         End Try
     End Sub
 
@@ -413,6 +417,7 @@ Partial Public Class frm_Rel_Faturamento
             End If
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
+            e.Cancel = True
         End Try
     End Sub
 

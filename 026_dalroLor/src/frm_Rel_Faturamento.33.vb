@@ -72,9 +72,10 @@ Partial Public Class frm_Rel_Faturamento
                               System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
             End If
         Catch ex As Exception
-            ' e.Cancel is not set here, so after a failed lookup focus is still allowed to leave
-            ' the box.
+            ' A failed lookup cancels validation, so focus stays in the box until the code can
+            ' be checked.
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & GetCurrentMethod.Name, Me.Name, Nothing)
+            e.Cancel = True
         End Try
 
     End Sub
@@ -173,6 +174,7 @@ Partial Public Class frm_Rel_Faturamento
             End If
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & GetCurrentMethod.Name, Me.Name, Nothing)
+            e.Cancel = True
         End Try
 
     End Sub
@@ -265,6 +267,7 @@ Partial Public Class frm_Rel_Faturamento
             End If
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & GetCurrentMethod.Name, Me.Name, Nothing)
+            e.Cancel = True
         End Try
 
     End Sub
@@ -355,6 +358,7 @@ Partial Public Class frm_Rel_Faturamento
             End If
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & GetCurrentMethod.Name, Me.Name, Nothing)
+            e.Cancel = True
         End Try
 
     End Sub
@@ -435,6 +439,7 @@ Partial Public Class frm_Rel_Faturamento
 
                 If Achei = False Then
                     lbl_Tipo_Pedido.Text = ""
+                    e.Cancel = True
                     Exit Sub
                 End If
 
@@ -464,6 +469,7 @@ Partial Public Class frm_Rel_Faturamento
             End If
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & GetCurrentMethod.Name, Me.Name, Nothing)
+            e.Cancel = True
         End Try
 
     End Sub
@@ -570,6 +576,7 @@ Partial Public Class frm_Rel_Faturamento
 
                 If Achei = False Then
                     lbl_Obra.Text = ""
+                    e.Cancel = True
                     Exit Sub
                 End If
 
@@ -602,6 +609,7 @@ Partial Public Class frm_Rel_Faturamento
             End If
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & GetCurrentMethod.Name, Me.Name, Nothing)
+            e.Cancel = True
         End Try
 
     End Sub

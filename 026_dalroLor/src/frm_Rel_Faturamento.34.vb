@@ -120,6 +120,7 @@ Partial Public Class frm_Rel_Faturamento
 
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
+            e.Cancel = True
         End Try
 
     End Sub
@@ -346,6 +347,7 @@ Partial Public Class frm_Rel_Faturamento
 
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
+            e.Cancel = True
         End Try
 
     End Sub
@@ -517,6 +519,7 @@ Partial Public Class frm_Rel_Faturamento
 
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
+            e.Cancel = True
         End Try
 
     End Sub
@@ -642,6 +645,7 @@ Partial Public Class frm_Rel_Faturamento
 
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
+            e.Cancel = True
         End Try
 
     End Sub
