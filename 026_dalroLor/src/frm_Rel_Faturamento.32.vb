@@ -147,6 +147,11 @@ Partial Public Class frm_Rel_Faturamento
                             If Get_DeadLock(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, ex.Message & vbCrLf & "Comando: " & sql) = False Then Exit Do
                         End Try
                     Loop
+                    If .State = ADODB.ObjectStateEnum.adStateClosed Then
+                        lbl_Obra.Text = ""
+                        e.Cancel = True
+                        Exit Sub
+                    End If
                     sql = vbNullString
                     If .RecordCount = 0 Then
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_Obra, "Nenhum Regisro com este Código", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)

@@ -485,6 +485,11 @@ Partial Public Class frm_Rel_Faturamento
                     End Try
                 Loop
 
+                If Rst_Contratos.State = ADODB.ObjectStateEnum.adStateClosed Then
+                    e.Cancel = True
+                    Exit Sub
+                End If
+
                 Cmd_Pesquisa = String.Empty
 
                 With Rst_Contratos
