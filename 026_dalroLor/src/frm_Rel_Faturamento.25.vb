@@ -338,6 +338,7 @@ Partial Public Class frm_Rel_Faturamento
 
     Private Sub ed_Filial_Validating(sender As Object, e As CancelEventArgs) Handles ed_Filial.Validating
 
+        Dim Tb_Consulta As New ADODB.Recordset
         Try
 
             ' A field still showing the placeholder text skips validation entirely.
@@ -350,7 +351,6 @@ Partial Public Class frm_Rel_Faturamento
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Filial."
                 Application.DoEvents()
 
-                Dim Tb_Consulta As New ADODB.Recordset
                 Dim Sql_Comando As String
 
                 With Tb_Consulta
@@ -404,6 +404,7 @@ Partial Public Class frm_Rel_Faturamento
 
         Catch ex As Exception
 
+            Fechar_Recordset(Tb_Consulta)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             e.Cancel = True
 
@@ -466,6 +467,7 @@ Partial Public Class frm_Rel_Faturamento
 
     Private Sub ed_Empresa_Validating(sender As Object, e As CancelEventArgs) Handles ed_Empresa.Validating
 
+        Dim Tb_Consulta As New ADODB.Recordset
         Try
 
             ' Same placeholder rule as the branch field.
@@ -476,7 +478,6 @@ Partial Public Class frm_Rel_Faturamento
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Empresa."
                 Application.DoEvents()
 
-                Dim Tb_Consulta As New ADODB.Recordset
                 Dim Sql_Comando As String
 
                 With Tb_Consulta
@@ -525,6 +526,7 @@ Partial Public Class frm_Rel_Faturamento
 
         Catch ex As Exception
 
+            Fechar_Recordset(Tb_Consulta)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             e.Cancel = True
 

@@ -12,6 +12,7 @@ Partial Public Class frm_Rel_Faturamento
 #Region "Entidades"
 
     Private Sub txt_Entidade_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Entidade.Validating
+        Dim DbAux As New ADODB.Recordset
         Try
             If txt_Entidade.Text = Variaveis.txt_DescCampo Then Exit Sub
 
@@ -21,7 +22,6 @@ Partial Public Class frm_Rel_Faturamento
                 Application.DoEvents()
 
                 Dim Consulta As String
-                Dim DbAux As New ADODB.Recordset
                 Dim rs As _Recordset = DbAux
 
                 With rs
@@ -69,6 +69,7 @@ Partial Public Class frm_Rel_Faturamento
             End If
 
         Catch ex As System.Exception
+            Fechar_Recordset(DbAux)
             Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             e.Cancel = True
         End Try
@@ -206,6 +207,7 @@ Partial Public Class frm_Rel_Faturamento
         End Try
     End Sub
     Private Sub txt_Carteira_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Carteira.Validating
+        Dim DbAux As New ADODB.Recordset
         Try
             If txt_Carteira.Text = Variaveis.txt_DescCampo Then Exit Sub
 
@@ -214,7 +216,6 @@ Partial Public Class frm_Rel_Faturamento
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Carteira."
                 Application.DoEvents()
 
-                Dim DbAux As New ADODB.Recordset
 
                 With DbAux
                     .ActiveConnection = CnBanco
@@ -259,6 +260,7 @@ Partial Public Class frm_Rel_Faturamento
             End If
 
         Catch ex As System.Exception
+            Fechar_Recordset(DbAux)
             Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             e.Cancel = True
         End Try
@@ -299,6 +301,7 @@ Partial Public Class frm_Rel_Faturamento
         End Try
     End Sub
     Private Sub txt_FrPagto_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_FrPagto.Validating
+        Dim DbAux As New ADODB.Recordset
         Try
             If txt_FrPagto.Text = Variaveis.txt_DescCampo Then Exit Sub
 
@@ -307,7 +310,6 @@ Partial Public Class frm_Rel_Faturamento
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Forma de Pagamento."
                 Application.DoEvents()
 
-                Dim DbAux As New ADODB.Recordset
 
                 With DbAux
                     .ActiveConnection = CnBanco
@@ -349,6 +351,7 @@ Partial Public Class frm_Rel_Faturamento
             End If
 
         Catch ex As System.Exception
+            Fechar_Recordset(DbAux)
             Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             e.Cancel = True
         End Try
@@ -379,6 +382,7 @@ Partial Public Class frm_Rel_Faturamento
         e.KeyChar = Convert.ToChar(Funcoes.Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
     Private Sub txt_Transportador_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Transportador.Validating
+        Dim DbAux As New ADODB.Recordset
         Try
             If txt_Transportador.Text = Variaveis.txt_DescCampo Then Exit Sub
 
@@ -388,7 +392,6 @@ Partial Public Class frm_Rel_Faturamento
                 Application.DoEvents()
 
                 Dim Consulta As String
-                Dim DbAux As New ADODB.Recordset
                 Dim rs As _Recordset = DbAux
 
                 With rs
@@ -424,6 +427,7 @@ Partial Public Class frm_Rel_Faturamento
             End If
 
         Catch ex As System.Exception
+            Fechar_Recordset(DbAux)
             Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             e.Cancel = True
         End Try
@@ -473,6 +477,7 @@ Partial Public Class frm_Rel_Faturamento
         End Try
     End Sub
     Private Sub txt_Vendedor_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Vendedor.Validating
+        Dim DbAux As New ADODB.Recordset
         Try
             If txt_Vendedor.Text = Variaveis.txt_DescCampo Then Exit Sub
 
@@ -482,7 +487,6 @@ Partial Public Class frm_Rel_Faturamento
                 Application.DoEvents()
 
                 Dim Consulta As String
-                Dim DbAux As New ADODB.Recordset
                 Dim rs As _Recordset = DbAux
 
                 With rs
@@ -519,6 +523,7 @@ Partial Public Class frm_Rel_Faturamento
             End If
 
         Catch ex As System.Exception
+            Fechar_Recordset(DbAux)
             Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             e.Cancel = True
         End Try

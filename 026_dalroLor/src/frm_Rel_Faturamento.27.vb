@@ -49,6 +49,7 @@ Partial Public Class frm_Rel_Faturamento
     ''' </summary>
     Private Sub txt_Regiao_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Regiao.Validating
 
+        Dim Tabela As New Recordset
         Try
 
             ' If the text equals txt_DescCampo, the lookup is skipped and the label and error icon
@@ -65,7 +66,6 @@ Partial Public Class frm_Rel_Faturamento
                 ' This lets the status text repaint before the query blocks the UI thread.
                 Application.DoEvents()
 
-                Dim Tabela As New Recordset
                 Dim SQL As String
 
                 With Tabela
@@ -107,6 +107,7 @@ Partial Public Class frm_Rel_Faturamento
             End If
 
         Catch ex As Exception
+            Fechar_Recordset(Tabela)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
             e.Cancel = True
         End Try
@@ -149,6 +150,7 @@ Partial Public Class frm_Rel_Faturamento
     End Sub
     Private Sub txt_Produto_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Produto.Validating
 
+        Dim Tabela As New Recordset
         Try
 
             If txt_Produto.Text = txt_DescCampo Then
@@ -162,7 +164,6 @@ Partial Public Class frm_Rel_Faturamento
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Material."
                 Application.DoEvents()
 
-                Dim Tabela As New Recordset
                 Dim SQL As String
 
                 With Tabela
@@ -218,6 +219,7 @@ Partial Public Class frm_Rel_Faturamento
             End If
 
         Catch ex As Exception
+            Fechar_Recordset(Tabela)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
             e.Cancel = True
         End Try
@@ -256,6 +258,7 @@ Partial Public Class frm_Rel_Faturamento
     End Sub
     Private Sub txt_Servico_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Servico.Validating
 
+        Dim Tabela As New Recordset
         Try
 
             If txt_Servico.Text = txt_DescCampo Then Exit Sub
@@ -265,7 +268,6 @@ Partial Public Class frm_Rel_Faturamento
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Serviço."
                 Application.DoEvents()
 
-                Dim Tabela As New Recordset
                 Dim SQL As String
 
                 With Tabela
@@ -302,6 +304,7 @@ Partial Public Class frm_Rel_Faturamento
             End If
 
         Catch ex As Exception
+            Fechar_Recordset(Tabela)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
             e.Cancel = True
         End Try
@@ -340,6 +343,7 @@ Partial Public Class frm_Rel_Faturamento
     End Sub
     Private Sub txt_SubGrupo_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_SubGrupo.Validating
 
+        Dim Tabela As New Recordset
         Try
 
             If txt_SubGrupo.Text = txt_DescCampo Then
@@ -351,7 +355,6 @@ Partial Public Class frm_Rel_Faturamento
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando SubGrupo."
                 Application.DoEvents()
 
-                Dim Tabela As New Recordset
                 Dim SQL As String
 
                 With Tabela
@@ -386,6 +389,7 @@ Partial Public Class frm_Rel_Faturamento
             End If
 
         Catch ex As Exception
+            Fechar_Recordset(Tabela)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
             e.Cancel = True
         End Try
@@ -424,6 +428,7 @@ Partial Public Class frm_Rel_Faturamento
         SemFocus(Me, txt_Cidade, 1)
     End Sub
     Private Sub txt_Cidade_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Cidade.Validating
+        Dim Tabela As New Recordset
         Try
             If txt_Cidade.Text = txt_DescCampo Then Exit Sub
 
@@ -431,7 +436,6 @@ Partial Public Class frm_Rel_Faturamento
                     frm_Principal.st_Status.Text = "Aguarde... Pesquisando Cidade."
                     Application.DoEvents()
 
-                    Dim Tabela As New Recordset
                     Dim SQL As String
 
                     With Tabela
@@ -469,6 +473,7 @@ Partial Public Class frm_Rel_Faturamento
                 End If
 
         Catch ex As Exception
+            Fechar_Recordset(Tabela)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
             e.Cancel = True
         End Try
@@ -506,6 +511,7 @@ Partial Public Class frm_Rel_Faturamento
     End Sub
     Private Sub txt_Marca_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Marca.Validating
 
+        Dim Tabela As New Recordset
         Try
 
             If txt_Marca.Text = txt_DescCampo Then
@@ -517,7 +523,6 @@ Partial Public Class frm_Rel_Faturamento
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Marca."
                 Application.DoEvents()
 
-                Dim Tabela As New Recordset
                 Dim SQL As String
 
                 With Tabela
@@ -552,6 +557,7 @@ Partial Public Class frm_Rel_Faturamento
             End If
 
         Catch ex As Exception
+            Fechar_Recordset(Tabela)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
             e.Cancel = True
         End Try

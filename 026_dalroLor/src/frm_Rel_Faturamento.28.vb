@@ -53,6 +53,7 @@ Partial Public Class frm_Rel_Faturamento
 
     Private Sub txt_Marca_Equipamento_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) _
         Handles txt_Marca_Equipamento.Validating
+        Dim rst_Consultas As New ADODB.Recordset
         Try
             ' When the box holds the same text as txt_DescCampo, validation stops here with no
             ' lookup, and the label and error icon keep their last state.
@@ -67,7 +68,6 @@ Partial Public Class frm_Rel_Faturamento
                 ' Without it the "Aguarde" text may not appear until the lookup has finished.
                 Application.DoEvents()
 
-                Dim rst_Consultas As New ADODB.Recordset
                 Dim str_sql As String
 
                 With rst_Consultas
@@ -117,6 +117,7 @@ Partial Public Class frm_Rel_Faturamento
         Catch ex As Exception
             ' An exception is reported through Trata_Erros and not rethrown. Validation is then
             ' cancelled, so focus stays in the box until the code can be checked.
+            Fechar_Recordset(rst_Consultas)
             Call Trata_Erros(ex.Message + vbCrLf + "Natureza do Evento: " + System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
 
             e.Cancel = True
@@ -176,6 +177,7 @@ Partial Public Class frm_Rel_Faturamento
 
     Private Sub txt_Grupo_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) _
         Handles txt_Grupo.Validating
+        Dim rst_Consultas As New ADODB.Recordset
         Try
             If txt_Grupo.Text = txt_DescCampo Then Exit Sub
 
@@ -183,7 +185,6 @@ Partial Public Class frm_Rel_Faturamento
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Grupo."
                 Application.DoEvents()
 
-                Dim rst_Consultas As New ADODB.Recordset
                 Dim str_sql As String
 
                 With rst_Consultas
@@ -222,6 +223,7 @@ Partial Public Class frm_Rel_Faturamento
             End If
 
         Catch ex As Exception
+            Fechar_Recordset(rst_Consultas)
             Call Trata_Erros(ex.Message + vbCrLf + "Natureza do Evento: " + System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
             e.Cancel = True
         End Try
@@ -413,6 +415,7 @@ Partial Public Class frm_Rel_Faturamento
 
     Private Sub txt_Grupo_Entidade_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) _
         Handles txt_Grupo_Entidade.Validating
+        Dim rst_Consultas As New ADODB.Recordset
         Try
             If txt_Grupo_Entidade.Text = txt_DescCampo Then Exit Sub
 
@@ -420,7 +423,6 @@ Partial Public Class frm_Rel_Faturamento
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Grupo Entidade."
                 Application.DoEvents()
 
-                Dim rst_Consultas As New ADODB.Recordset
                 Dim str_sql As String
 
                 With rst_Consultas
@@ -463,6 +465,7 @@ Partial Public Class frm_Rel_Faturamento
             End If
 
         Catch ex As Exception
+            Fechar_Recordset(rst_Consultas)
             Call Trata_Erros(ex.Message + vbCrLf + "Natureza do Evento: " + System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
             e.Cancel = True
         End Try
@@ -518,6 +521,7 @@ Partial Public Class frm_Rel_Faturamento
 
     Private Sub txt_Veiculo_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) _
         Handles txt_Veiculo.Validating
+        Dim rst_Consultas As New ADODB.Recordset
         Try
             If txt_Veiculo.Text = txt_DescCampo Then Exit Sub
 
@@ -525,7 +529,6 @@ Partial Public Class frm_Rel_Faturamento
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Veículo."
                 Application.DoEvents()
 
-                Dim rst_Consultas As New ADODB.Recordset
                 Dim str_sql As String
 
                 With rst_Consultas
@@ -565,6 +568,7 @@ Partial Public Class frm_Rel_Faturamento
             End If
 
         Catch ex As Exception
+            Fechar_Recordset(rst_Consultas)
             Call Trata_Erros(ex.Message + vbCrLf + "Natureza do Evento: " + System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
             e.Cancel = True
         End Try

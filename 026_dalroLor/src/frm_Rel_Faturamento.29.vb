@@ -6,6 +6,7 @@ Partial Public Class frm_Rel_Faturamento
     ''' then shows the description or an error mark.
     ''' </summary>
     Private Sub txt_Status_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Status.Validating
+        Dim vRs As ADODB.Recordset
         Try
             ' When the field holds txt_DescCampo, no lookup runs and the description and error
             ' mark are left as they are.
@@ -19,7 +20,6 @@ Partial Public Class frm_Rel_Faturamento
                 ' DoEvents lets the status bar repaint before the query blocks the UI thread.
                 Application.DoEvents()
 
-                Dim vRs As ADODB.Recordset
                 Dim vSQL As String = ""
 
                 vRs = New ADODB.Recordset
@@ -67,6 +67,7 @@ Partial Public Class frm_Rel_Faturamento
             End If
 
         Catch ex As Exception
+            Fechar_Recordset(vRs)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             e.Cancel = True
         End Try
@@ -119,6 +120,7 @@ Partial Public Class frm_Rel_Faturamento
     End Sub
 
     Private Sub txt_Localizacao_Estoque_Cadastro_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Localizacao_Estoque_Cadastro.Validating
+        Dim vRs As ADODB.Recordset
         Try
             If txt_Localizacao_Estoque_Cadastro.Text = txt_DescCampo Then
                 Exit Sub
@@ -129,7 +131,6 @@ Partial Public Class frm_Rel_Faturamento
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Localização Estoque."
                 Application.DoEvents()
 
-                Dim vRs As ADODB.Recordset
                 Dim vSQL As String
 
                 vRs = New ADODB.Recordset
@@ -163,6 +164,7 @@ Partial Public Class frm_Rel_Faturamento
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_Localizacao_Estoque_Cadastro, "", ErrorIconAlignment.MiddleLeft)
             End If
         Catch ex As Exception
+            Fechar_Recordset(vRs)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             e.Cancel = True
         End Try
@@ -204,6 +206,7 @@ Partial Public Class frm_Rel_Faturamento
     End Sub
 
     Private Sub txt_Impressora_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Impressora.Validating
+        Dim vRs As ADODB.Recordset
         Try
             If txt_Impressora.Text = txt_DescCampo Then
                 Exit Sub
@@ -214,7 +217,6 @@ Partial Public Class frm_Rel_Faturamento
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Impressora PDV."
                 Application.DoEvents()
 
-                Dim vRs As ADODB.Recordset
                 Dim vSQL As String
 
                 vRs = New ADODB.Recordset
@@ -252,6 +254,7 @@ Partial Public Class frm_Rel_Faturamento
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_Impressora, "", ErrorIconAlignment.MiddleLeft)
             End If
         Catch ex As Exception
+            Fechar_Recordset(vRs)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             e.Cancel = True
         End Try
@@ -310,6 +313,7 @@ Partial Public Class frm_Rel_Faturamento
     End Sub
 
     Private Sub txt_Tecnico_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Tecnico.Validating
+        Dim vRs As ADODB.Recordset
         Try
             If txt_Tecnico.Text = txt_DescCampo Then
                 Exit Sub
@@ -320,7 +324,6 @@ Partial Public Class frm_Rel_Faturamento
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Técnico."
                 Application.DoEvents()
 
-                Dim vRs As ADODB.Recordset
                 Dim vSQL As String
 
                 vRs = New ADODB.Recordset
@@ -357,6 +360,7 @@ Partial Public Class frm_Rel_Faturamento
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_Tecnico, "", ErrorIconAlignment.MiddleLeft)
             End If
         Catch ex As Exception
+            Fechar_Recordset(vRs)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             e.Cancel = True
         End Try
@@ -405,6 +409,7 @@ Partial Public Class frm_Rel_Faturamento
     ''' running a query.
     ''' </summary>
     Private Sub txt_Fornecedor_Principal_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Fornecedor_Principal.Validating
+        Dim vRs As ADODB.Recordset
         Try
             If txt_Fornecedor_Principal.Text = txt_DescCampo Then
                 Exit Sub
@@ -415,7 +420,6 @@ Partial Public Class frm_Rel_Faturamento
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Fornecedor."
                 Application.DoEvents()
 
-                Dim vRs As ADODB.Recordset
                 Dim vSQL As String
 
                 vRs = New ADODB.Recordset
@@ -474,6 +478,7 @@ Partial Public Class frm_Rel_Faturamento
             End If
 
         Catch ex As Exception
+            Fechar_Recordset(vRs)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             e.Cancel = True
         End Try

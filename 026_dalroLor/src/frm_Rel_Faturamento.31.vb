@@ -38,6 +38,7 @@ Partial Public Class frm_Rel_Faturamento
     ''' </summary>
     Private Sub txt_Classificacao_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Classificacao.Validating
 
+        Dim _Tabela As New Recordset
         Try
 
             ' When the box still holds txt_DescCampo, no lookup runs, and the label and error icon
@@ -54,7 +55,6 @@ Partial Public Class frm_Rel_Faturamento
                 ' DoEvents lets the status text paint before the query below blocks the UI thread.
                 Application.DoEvents()
 
-                Dim _Tabela As New Recordset
                 Dim _Str As String
 
                 With _Tabela
@@ -103,6 +103,7 @@ Partial Public Class frm_Rel_Faturamento
 
         Catch ex As Exception
 
+            Fechar_Recordset(_Tabela)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             e.Cancel = True
 
@@ -181,6 +182,7 @@ Partial Public Class frm_Rel_Faturamento
     ''' </summary>
     Private Sub txt_UF_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_UF.Validating
 
+        Dim _Tabela As New Recordset
         Try
 
             If txt_UF.Text = txt_DescCampo Then Exit Sub
@@ -190,7 +192,6 @@ Partial Public Class frm_Rel_Faturamento
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando UF/Estado."
                 Application.DoEvents()
 
-                Dim _Tabela As New Recordset
                 Dim _Str As String
 
                 With _Tabela
@@ -232,6 +233,7 @@ Partial Public Class frm_Rel_Faturamento
 
         Catch ex As Exception
 
+            Fechar_Recordset(_Tabela)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             e.Cancel = True
 
@@ -301,6 +303,7 @@ Partial Public Class frm_Rel_Faturamento
     ''' </summary>
     Private Sub txt_tomador_Frete_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_tomador_Frete.Validating
 
+        Dim _Tabela As New Recordset
         Try
 
             If txt_tomador_Frete.Text = txt_DescCampo Then
@@ -314,7 +317,6 @@ Partial Public Class frm_Rel_Faturamento
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tomador do Frete."
                 System.Windows.Forms.Application.DoEvents()
 
-                Dim _Tabela As New Recordset
                 Dim _Str As String = ""
 
                 With _Tabela
@@ -356,6 +358,7 @@ Partial Public Class frm_Rel_Faturamento
 
         Catch ex As Exception
 
+            Fechar_Recordset(_Tabela)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             e.Cancel = True
 
@@ -515,6 +518,7 @@ Partial Public Class frm_Rel_Faturamento
     ''' </summary>
     Private Sub txt_Vendedor_Indicador_Venda_Indicador_Venda_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Vendedor_Indicador_Venda.Validating
 
+        Dim _Tabela As New Recordset
         Try
 
             If txt_Vendedor_Indicador_Venda.Text = txt_DescCampo Then
@@ -528,7 +532,6 @@ Partial Public Class frm_Rel_Faturamento
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Vendedor."
                 Application.DoEvents()
 
-                Dim _Tabela As New Recordset
                 Dim _Str As String
 
                 With _Tabela
@@ -571,6 +574,7 @@ Partial Public Class frm_Rel_Faturamento
 
         Catch ex As Exception
 
+            Fechar_Recordset(_Tabela)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             e.Cancel = True
 
@@ -639,6 +643,7 @@ Partial Public Class frm_Rel_Faturamento
     ''' </summary>
     Private Sub txt_Funcionario_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Funcionario.Validating
 
+        Dim _Tabela As New Recordset
         Try
 
             If txt_Funcionario.Text = txt_DescCampo Then
@@ -652,7 +657,6 @@ Partial Public Class frm_Rel_Faturamento
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Ajudante Um."
                 Application.DoEvents()
 
-                Dim _Tabela As New Recordset
                 Dim _Str As String = ""
 
                 With _Tabela
@@ -697,6 +701,7 @@ Partial Public Class frm_Rel_Faturamento
 
         Catch ex As Exception
 
+            Fechar_Recordset(_Tabela)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             e.Cancel = True
 

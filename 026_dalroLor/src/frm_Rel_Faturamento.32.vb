@@ -6,6 +6,7 @@ Partial Public Class frm_Rel_Faturamento
     ''' number matches no row.
     ''' </summary>
     Private Sub txt_Rota_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Rota.Validating
+        Dim rs As New ADODB.Recordset
         Try
             ' When the text equals txt_DescCampo, nothing is queried and the label and error icon
             ' keep their current state.
@@ -16,7 +17,6 @@ Partial Public Class frm_Rel_Faturamento
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Rota."
                 ' Lets the status bar repaint before the query blocks the UI thread.
                 System.Windows.Forms.Application.DoEvents()
-                Dim rs As New ADODB.Recordset
                 Dim sql As String = ""
                 With rs
                     .ActiveConnection = CnBanco
@@ -47,6 +47,7 @@ Partial Public Class frm_Rel_Faturamento
             End If
         Catch ex As Exception
             ' The handler's name is appended so the logged error shows which event failed.
+            Fechar_Recordset(rs)
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
             e.Cancel = True
         End Try
@@ -123,13 +124,13 @@ Partial Public Class frm_Rel_Faturamento
     ''' Same lookup as the route box, but here the recordset is opened directly with a retry loop.
     ''' </summary>
     Private Sub txt_Obra_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Obra.Validating
+        Dim rs As New ADODB.Recordset
         Try
             If txt_Obra.Text = txt_DescCampo Then Exit Sub
             If IsNumeric(txt_Obra.Text) = True Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Obra."
                 System.Windows.Forms.Application.DoEvents()
                 Dim sql As String
-                Dim rs As New ADODB.Recordset
                 With rs
                     .ActiveConnection = CnBanco
                     .CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -169,6 +170,7 @@ Partial Public Class frm_Rel_Faturamento
             End If
 
         Catch ex As Exception
+            Fechar_Recordset(rs)
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
             e.Cancel = True
         End Try
@@ -243,12 +245,12 @@ Partial Public Class frm_Rel_Faturamento
     ''' Same lookup pattern, against TBL_TIPO_ATENDIMENTO.
     ''' </summary>
     Private Sub txt_Tipo_Atendimento_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Tipo_Atendimento.Validating
+        Dim rs As New ADODB.Recordset
         Try
             If txt_Tipo_Atendimento.Text = txt_DescCampo Then Exit Sub
             If IsNumeric(txt_Tipo_Atendimento.Text) = True Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tipo de Atendimento."
                 System.Windows.Forms.Application.DoEvents()
-                Dim rs As New ADODB.Recordset
                 Dim sql As String
                 With rs
                     .ActiveConnection = CnBanco
@@ -273,6 +275,7 @@ Partial Public Class frm_Rel_Faturamento
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_Tipo_Atendimento, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
             End If
         Catch ex As Exception
+            Fechar_Recordset(rs)
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
             e.Cancel = True
         End Try
@@ -315,12 +318,12 @@ Partial Public Class frm_Rel_Faturamento
     ''' Looks the city up in SEL_ENDERECO_CIDADES by CD_CIDADE.
     ''' </summary>
     Private Sub txt_Cidade_Prestacao_Servico_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Cidade_Prestacao_Servico.Validating
+        Dim rs As New ADODB.Recordset
         Try
             If txt_Cidade_Prestacao_Servico.Text = txt_DescCampo Then Exit Sub
             If IsNumeric(txt_Cidade_Prestacao_Servico.Text) = True Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Cidade."
                 System.Windows.Forms.Application.DoEvents()
-                Dim rs As New ADODB.Recordset
                 Dim sql As String
                 With rs
                     .ActiveConnection = CnBanco
@@ -346,6 +349,7 @@ Partial Public Class frm_Rel_Faturamento
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_Cidade_Prestacao_Servico, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
             End If
         Catch ex As Exception
+            Fechar_Recordset(rs)
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
             e.Cancel = True
         End Try
@@ -390,12 +394,12 @@ Partial Public Class frm_Rel_Faturamento
     ''' The state is looked up by its numeric CD_ESTADO, not by its letter abbreviation.
     ''' </summary>
     Private Sub txt_UF_Prestacao_Servico_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_UF_Prestacao_Servico.Validating
+        Dim rs As New ADODB.Recordset
         Try
             If txt_UF_Prestacao_Servico.Text = txt_DescCampo Then Exit Sub
             If IsNumeric(txt_UF_Prestacao_Servico.Text) = True Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando UF/Estado."
                 System.Windows.Forms.Application.DoEvents()
-                Dim rs As New ADODB.Recordset
                 Dim sql As String
                 With rs
                     .ActiveConnection = CnBanco
@@ -421,6 +425,7 @@ Partial Public Class frm_Rel_Faturamento
 
             End If
         Catch ex As Exception
+            Fechar_Recordset(rs)
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
             e.Cancel = True
         End Try

@@ -11,8 +11,8 @@ Partial Public Class frm_Rel_Faturamento
     ''' in the box.
     ''' </summary>
     Private Sub txt_Departamento_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Departamento.Validating
+        Dim Rst As ADODB.Recordset
         Try
-            Dim Rst As ADODB.Recordset
             Dim SQL As String = ""
 
             ' Text equal to Variaveis.txt_DescCampo is skipped entirely. The label and the error
@@ -60,8 +60,8 @@ Partial Public Class frm_Rel_Faturamento
                                   System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                 End If
 
-                ' The recordset is closed only on this normal path. If an exception is raised
-                ' earlier, control goes straight to the Catch.
+                ' The recordset is closed here on the normal path. If an exception is raised
+                ' earlier, the Catch closes it.
                 Rst.Close()
                 Rst = Nothing
 
@@ -74,6 +74,7 @@ Partial Public Class frm_Rel_Faturamento
         Catch ex As Exception
             ' A failed lookup cancels validation, so focus stays in the box until the code can
             ' be checked.
+            Fechar_Recordset(Rst)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & GetCurrentMethod.Name, Me.Name, Nothing)
             e.Cancel = True
         End Try
@@ -122,8 +123,8 @@ Partial Public Class frm_Rel_Faturamento
     ''' description goes to lbl_SubDepartamento.
     ''' </summary>
     Private Sub txt_SubDepartamento_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_SubDepartamento.Validating
+        Dim Rst As ADODB.Recordset
         Try
-            Dim Rst As ADODB.Recordset
             Dim SQL As String = ""
 
             If txt_SubDepartamento.Text = Variaveis.txt_DescCampo Then Exit Sub
@@ -173,6 +174,7 @@ Partial Public Class frm_Rel_Faturamento
                               System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
             End If
         Catch ex As Exception
+            Fechar_Recordset(Rst)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & GetCurrentMethod.Name, Me.Name, Nothing)
             e.Cancel = True
         End Try
@@ -215,8 +217,8 @@ Partial Public Class frm_Rel_Faturamento
     ''' goes to lbl_Convenio_Empresa.
     ''' </summary>
     Private Sub txt_Convenio_Empresa_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Convenio_Empresa.Validating
+        Dim Rst As ADODB.Recordset
         Try
-            Dim Rst As ADODB.Recordset
             Dim SQL As String
 
             If txt_Convenio_Empresa.Text = Variaveis.txt_DescCampo Then Exit Sub
@@ -266,6 +268,7 @@ Partial Public Class frm_Rel_Faturamento
                               System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
             End If
         Catch ex As Exception
+            Fechar_Recordset(Rst)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & GetCurrentMethod.Name, Me.Name, Nothing)
             e.Cancel = True
         End Try
@@ -306,8 +309,8 @@ Partial Public Class frm_Rel_Faturamento
     ''' goes to lbl_Equipamento.
     ''' </summary>
     Private Sub txt_Equipamento_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Equipamento.Validating
+        Dim Rst As ADODB.Recordset
         Try
-            Dim Rst As ADODB.Recordset
             Dim SQL As String
 
             If txt_Equipamento.Text = Variaveis.txt_DescCampo Then Exit Sub
@@ -357,6 +360,7 @@ Partial Public Class frm_Rel_Faturamento
                               System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
             End If
         Catch ex As Exception
+            Fechar_Recordset(Rst)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & GetCurrentMethod.Name, Me.Name, Nothing)
             e.Cancel = True
         End Try
@@ -397,8 +401,8 @@ Partial Public Class frm_Rel_Faturamento
     ''' instead of calling Abrir_RecordSet.
     ''' </summary>
     Private Sub txt_Tipo_Pedido_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Tipo_Pedido.Validating
+        Dim Rst As ADODB.Recordset
         Try
-            Dim Rst As ADODB.Recordset
             Dim SQL As String
             Dim Achei As Boolean
 
@@ -468,6 +472,7 @@ Partial Public Class frm_Rel_Faturamento
                               System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
             End If
         Catch ex As Exception
+            Fechar_Recordset(Rst)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & GetCurrentMethod.Name, Me.Name, Nothing)
             e.Cancel = True
         End Try
@@ -538,8 +543,8 @@ Partial Public Class frm_Rel_Faturamento
     ''' order-type lookup.
     ''' </summary>
     Private Sub txt_Contato_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Contato.Validating
+        Dim Rst As ADODB.Recordset
         Try
-            Dim Rst As ADODB.Recordset
             Dim SQL As String
             Dim Achei As Boolean
 
@@ -608,6 +613,7 @@ Partial Public Class frm_Rel_Faturamento
                               System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
             End If
         Catch ex As Exception
+            Fechar_Recordset(Rst)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & GetCurrentMethod.Name, Me.Name, Nothing)
             e.Cancel = True
         End Try

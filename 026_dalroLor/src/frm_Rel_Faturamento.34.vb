@@ -55,6 +55,7 @@ Partial Public Class frm_Rel_Faturamento
 
     Private Sub txt_Promocao_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Promocao.Validating
 
+        Dim Rst_Promocao As New ADODB.Recordset
         Try
 
             ' Text equal to Variaveis.txt_DescCampo is left alone. There is no lookup, the label
@@ -70,7 +71,6 @@ Partial Public Class frm_Rel_Faturamento
                 ' Other pending messages are also processed during validation.
                 Application.DoEvents()
 
-                Dim Rst_Promocao As New ADODB.Recordset
                 Dim Cmd_Pesquisa As String = ""
 
                 With Rst_Promocao
@@ -119,6 +119,7 @@ Partial Public Class frm_Rel_Faturamento
             End If
 
         Catch ex As Exception
+            Fechar_Recordset(Rst_Promocao)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
             e.Cancel = True
         End Try
@@ -294,6 +295,7 @@ Partial Public Class frm_Rel_Faturamento
 
     Private Sub txt_Classificacao_Material_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Classificacao_Material.Validating
 
+        Dim Rst_Classificacao As New ADODB.Recordset
         Try
 
             If txt_Classificacao_Material.Text = Variaveis.txt_DescCampo Then Exit Sub
@@ -303,7 +305,6 @@ Partial Public Class frm_Rel_Faturamento
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Classificação."
                 Application.DoEvents()
 
-                Dim Rst_Classificacao As New ADODB.Recordset
                 Dim Cmd_Pesquisa As String
 
                 With Rst_Classificacao
@@ -346,6 +347,7 @@ Partial Public Class frm_Rel_Faturamento
             End If
 
         Catch ex As Exception
+            Fechar_Recordset(Rst_Classificacao)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
             e.Cancel = True
         End Try
@@ -593,6 +595,7 @@ Partial Public Class frm_Rel_Faturamento
 
     Private Sub txt_Estado_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Estado.Validating
 
+        Dim Rst_Estado As New ADODB.Recordset
         Try
 
             ' The same skip rule as the other lookup fields applies, so the label and icon are
@@ -606,7 +609,6 @@ Partial Public Class frm_Rel_Faturamento
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Estado."
                 Application.DoEvents()
 
-                Dim Rst_Estado As New ADODB.Recordset
                 Dim Cmd_Pesquisa As String
 
                 With Rst_Estado
@@ -649,6 +651,7 @@ Partial Public Class frm_Rel_Faturamento
             End If
 
         Catch ex As Exception
+            Fechar_Recordset(Rst_Estado)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
             e.Cancel = True
         End Try

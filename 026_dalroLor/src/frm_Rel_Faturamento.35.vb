@@ -33,6 +33,7 @@ Partial Public Class frm_Rel_Faturamento
         End Try
     End Sub
     Private Sub txt_Serie_NF_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Serie_NF.Validating
+        Dim cn As New ADODB.Recordset
         Try
             ' An empty series clears the label and the error mark without blocking focus.
             If txt_Serie_NF.Text = "" Then
@@ -50,7 +51,6 @@ Partial Public Class frm_Rel_Faturamento
                         ' DoEvents lets the status text paint before the query blocks the screen.
                         Application.DoEvents()
 
-                        Dim cn As New ADODB.Recordset
                         Dim strSql As String
 
                         With cn
@@ -94,6 +94,7 @@ Partial Public Class frm_Rel_Faturamento
             End If
 
         Catch ex As Exception
+            Fechar_Recordset(cn)
             Trata_Erros(ex.Message & vbCrLf & _
                         "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name _
                         , Me.Name, Nothing)
