@@ -148,4 +148,93 @@ Public Class Rel_Faturamento_Tests
         Assert.Equal({"1"}, Cargas)
     End Sub
 
+    ''' <summary>
+    ''' Order 1, delivered on 10/03/2026, holds product 7 and service 8. In the default order layout (Produto) for March by
+    ''' delivery date, with product 7 filtered the report holds the product alone, and with service 8 filtered the service alone.
+    ''' </summary>
+    <Fact>
+    Public Sub Pedidos_no_layout_padrao_trazem_so_o_produto_ou_o_servico_filtrado()
+        Dim ComProduto As String() = Nothing
+        Dim ComServico As String() = Nothing
+        Dim Comuns = "CD_PEDIDO, CD_ORCAMENTO, CD_STATUS, CD_ITEM, CD_EMPRESA, CD_FILIAL, CD_CLIENTE, CD_GRUPO_ENTIDADE, CD_GRUPO, CD_VENDEDOR, " &
+            "CD_CARTEIRA, CD_FORMA_PAGAMENTO, DS_UNIDADE, DT_EMISSAO, DT_ENTREGA, NR_QUANTIDADE, VL_UNITARIO, VL_TOTAL_ITEM, VL_FRETE, NR_PESO_BRUTO, " &
+            "PR_COMISSAO, AL_ICMS, PR_REDUCAO, PR_REDUCAO_ST, AL_IPI, AL_ICMS_SUBST, AL_MARGEM_SUBST, AL_PIS, AL_COFINS, VL_BASE_ICMS, " &
+            "VL_BASE_ICMS_SUBST, VL_ICMS, VL_ICMS_SUBST, VL_BASE_IPI, VL_IPI, VL_PIS, VL_COFINS, VL_COMISSAO, PR_DESCONTO, VL_DESCONTO, " &
+            "VL_DESCONTO_ITEM, VL_DESCONTO_RATEADO, VL_FRETE_ITEM, VL_SEGURO, VL_OUTRAS, VL_UNITARIO_MOEDA, VL_TOTAL_MOEDA, NR_PESO_LIQUIDO, " &
+            "VL_DESCONTO_AUTOMATICO, PR_DESCONTO_AUTOMATICO, VL_UNITARIO_VENDA, DS_OBS_INTERNA, DS_OBS, DS_OBS_ITENS, CD_CME, DS_CME"
+        Dim Do_Produto = "DT_ENTREGA_ITEM, VL_M2, NR_ALTURA_ITEM, NR_LARGURA_ITEM, VL_M2_CALCULADO, VL_UNITARIO_FRETE, DS_COMANDO, DS_MODELO, " &
+            "VL_MARGEM_CALCULADA, PR_MARGEM_CALCULADA, PR_LUCRO_CALCULADO, VL_UNITARIO_LIQUIDO, VL_TOTAL_LIQUIDO"
+        No_Relatorio("i89a_rel_fat_pedidos_layout_padrao",
+            Tabela("SRE_REL_PEDIDOS", Comuns & ", CD_MATERIAL, DS_MATERIAL, " & Do_Produto) &
+            Tabela("SRE_REL_PEDIDOS_SERVICOS", Comuns & ", CD_SERVICO, DS_SERVICO, VL_TOTAL") &
+            Tabela("TMP_PEDIDOS", "CD_USUARIO, " & Comuns & ", CD_MATERIAL, DS_MATERIAL, VL_TOTAL, " & Do_Produto) &
+            "INSERT INTO SRE_REL_PEDIDOS (CD_PEDIDO, CD_ITEM, CD_MATERIAL, DT_ENTREGA) VALUES (1, 1, 7, '2026-03-10'); " &
+            "INSERT INTO SRE_REL_PEDIDOS_SERVICOS (CD_PEDIDO, CD_ITEM, CD_SERVICO, DT_ENTREGA) VALUES (1, 1, 8, '2026-03-10')",
+            Sub(Tela)
+                Tela_Teste.Achar(Of TextBox)(Tela, "txt_DtInicial").Text = "01/03/2026"
+                Tela_Teste.Achar(Of TextBox)(Tela, "txt_DtFinal").Text = "31/03/2026"
+                Tela_Teste.Achar(Of ComboBox)(Tela, "cmb_Layout").SelectedIndex = 0
+                Tela_Teste.Achar(Of ComboBox)(Tela, "cmb_Data_Filtrar").SelectedIndex = 1
+                Dim Produto = Tela_Teste.Achar(Of TextBox)(Tela, "txt_Produto")
+                Dim Servico = Tela_Teste.Achar(Of TextBox)(Tela, "txt_Servico")
+                Produto.Text = "7"
+                Chamar(Tela, "Pedidos")
+                ComProduto = Tela_Teste.Linhas("SELECT CAST(CD_PEDIDO AS INT) || ' ' || CAST(CD_MATERIAL AS INT) FROM TMP_PEDIDOS WHERE CD_USUARIO = 1 ORDER BY 1")
+                Produto.Text = ""
+                Servico.Text = "8"
+                Chamar(Tela, "Pedidos")
+                ComServico = Tela_Teste.Linhas("SELECT CAST(CD_PEDIDO AS INT) || ' ' || CAST(CD_MATERIAL AS INT) FROM TMP_PEDIDOS WHERE CD_USUARIO = 1 ORDER BY 1")
+            End Sub)
+        Assert.Equal({"1 7"}, ComProduto)
+        Assert.Equal({"1 8"}, ComServico)
+    End Sub
+
+    Private Shared ReadOnly Colunas_Ordem_Servico As String = "CD_ORDEM, CD_ITEM, CD_ORDEM_AGRUPADA, CD_EMPRESA, CD_FILIAL, CD_STATUS, " &
+        "CD_STATUS_SITUACAO, CD_CLIENTE, CD_TECNICO, CD_TIPO_SERVICO, CD_EQUIPAMENTO, CD_MARCA, CD_MODELO, CD_CARTEIRA, CD_FORMA_PAGAMENTO, " &
+        "DT_EMISSAO, DT_GARANTIA, DT_ENTREGA, DT_LANCAMENTO, NR_QUANTIDADE, VL_UNITARIO, VL_TOTAL, X_CANCELADO, CD_LANCAMENTO_NF"
+
+    ''' <summary>
+    ''' The service order report (no item detail, by issue date, March 2026) over the item rows of orders 1 to 3, issued on
+    ''' 10/03/2026, whose equipment has brand 3, 7 and 9, and whose warranty ends on 10/02, 10/03 and 10/05/2026. Filtro
+    ''' fills the report's filter boxes; the orders the report holds are given.
+    ''' </summary>
+    Private Shared Function Ordens_de_Servico(Esquema As String, Filtro As Action(Of frm_Rel_Faturamento)) As String()
+        Dim Ordens As String() = Nothing
+        Dim Horas = "HR_INICIO, HR_FIM, HR_INICIO_MANHA, HR_FIM_MANHA, HR_INICIO_TARDE, HR_FIM_TARDE, NR_HORIMETRO_INICIAL, NR_HORIMETRO_FINAL, DT_SERVICO"
+        No_Relatorio(Esquema,
+            Tabela("SRE_REL_ORDEM_SERVICO_ITENS", Colunas_Ordem_Servico & ", CD_MATERIAL, DS_MATERIAL, DS_UNIDADE, VL_DESCONTO_ITEM, VL_DESCONTO_RATEADO") &
+            Tabela("SRE_REL_ORDEM_SERVICO_SERVICOS", Colunas_Ordem_Servico & ", CD_SERVICO, DS_SERVICO, " & Horas) &
+            Tabela("TMP_ORDEM_SERVICO", "CD_USUARIO, " & Colunas_Ordem_Servico & ", CD_MATERIAL, DS_MATERIAL, DS_UNIDADE, VL_DESCONTO_ITEM, " &
+                   "VL_DESCONTO_RATEADO, " & Horas) &
+            Tabela("TBL_ORDEM_SERVICO", "CD_ORDEM, CD_MARCA") &
+            Tabela("TBL_ORDEM_SERVICO_EQUIPAMENTOS", "CD_ORDEM, CD_MARCA") &
+            "INSERT INTO SRE_REL_ORDEM_SERVICO_ITENS (CD_ORDEM, CD_ITEM, CD_MATERIAL, DT_EMISSAO, DT_GARANTIA) VALUES " &
+            "(1, 1, 5, '2026-03-10', '2026-02-10'), (2, 1, 5, '2026-03-10', '2026-03-10'), (3, 1, 5, '2026-03-10', '2026-05-10'); " &
+            "INSERT INTO TBL_ORDEM_SERVICO_EQUIPAMENTOS VALUES (1, 3), (2, 7), (3, 9)",
+            Sub(Tela)
+                Tela_Teste.Achar(Of TextBox)(Tela, "txt_DtInicial").Text = "01/03/2026"
+                Tela_Teste.Achar(Of TextBox)(Tela, "txt_DtFinal").Text = "31/03/2026"
+                Tela_Teste.Achar(Of ComboBox)(Tela, "cmb_Data_Filtrar").SelectedIndex = 0
+                Tela_Teste.Achar(Of ComboBox)(Tela, "cmb_Detalhar_Itens_Servicos").SelectedIndex = 1
+                Filtro(Tela)
+                Chamar(Tela, "Ordem_Servico")
+                Ordens = Tela_Teste.Linhas("SELECT CAST(CD_ORDEM AS INT) FROM TMP_ORDEM_SERVICO WHERE CD_USUARIO = 1 ORDER BY 1")
+            End Sub)
+        Return Ordens
+    End Function
+
+    ''' <summary>Equipment brands 3 and 7 chosen together ("3;7", as the brand search fills the box): orders 1 and 2.</summary>
+    <Fact>
+    Public Sub Ordem_de_servico_filtra_varias_marcas_de_equipamento()
+        Assert.Equal({"1", "2"}, Ordens_de_Servico("i89a_rel_fat_os_marcas",
+            Sub(Tela) Tela_Teste.Achar(Of TextBox)(Tela, "txt_Marca_Equipamento").Text = "3;7"))
+    End Sub
+
+    ''' <summary>Only the final warranty date, 31/03/2026, with the initial one empty: orders 1 and 2.</summary>
+    <Fact>
+    Public Sub Ordem_de_servico_filtra_garantia_so_pela_data_final()
+        Assert.Equal({"1", "2"}, Ordens_de_Servico("i89a_rel_fat_os_garantia",
+            Sub(Tela) Tela_Teste.Achar(Of TextBox)(Tela, "txt_DataGarantia_Final").Text = "31/03/2026"))
+    End Sub
+
 End Class
