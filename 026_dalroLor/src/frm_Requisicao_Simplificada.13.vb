@@ -23,6 +23,7 @@ Partial Public Class frm_Requisicao_Simplificada
 #Region "Produto"
 
     Private Sub txt_Produto_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Produto.Validating
+        Dim Rst_Tabela As New ADODB.Recordset
         Try
             If txt_Produto.Text = Variaveis.txt_DescCampo Then Exit Sub
 
@@ -42,7 +43,6 @@ Partial Public Class frm_Requisicao_Simplificada
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Material."
                 Application.DoEvents()
 
-                Dim Rst_Tabela As New ADODB.Recordset
                 With Rst_Tabela
                     .ActiveConnection = cn.CnBanco
                     .CursorLocation = CursorLocationEnum.adUseClient
@@ -144,6 +144,7 @@ Partial Public Class frm_Requisicao_Simplificada
             Formata_Campos()
 
         Catch Exception As Exception
+            Fechar_Recordset(Rst_Tabela)
             p.Trata_Erros(Exception.Message & vbNewLine &
                             "Natureza do Evento:  " & MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
@@ -362,7 +363,11 @@ Partial Public Class frm_Requisicao_Simplificada
         End If
 
         'Calcula % Desconto
-        txt_PrDesconto_Item.Text = (txt_VlDesconto_Item.Text / ed_VlTotal_Item.Text) * 100
+        If CDbl(ed_VlTotal_Item.Text) = 0 Then
+            txt_PrDesconto_Item.Text = 0
+        Else
+            txt_PrDesconto_Item.Text = (txt_VlDesconto_Item.Text / ed_VlTotal_Item.Text) * 100
+        End If
 
         Formata_Campos()
 
