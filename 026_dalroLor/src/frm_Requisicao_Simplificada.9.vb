@@ -213,7 +213,7 @@ Partial Public Class frm_Requisicao_Simplificada
             Else
                 Vetor_Dados_Atual_Itens = Carrega_Vetor_Dados_Tela(Me)
                 If Vetor_Dados_Anterior_Itens.Length > 1 Then
-                    Grava_Vetor_Dados_Tela(Me, "TBL_REQUISICAO_ITENS", Me.lbl_ID.Text, Vetor_Dados_Atual_Itens, Vetor_Dados_Anterior_Itens)
+                    Grava_Vetor_Dados_Tela(Me, If(X_Servico, "TBL_REQUISICAO_SERVICOS", "TBL_REQUISICAO_ITENS"), Me.lbl_ID.Text, Vetor_Dados_Atual_Itens, Vetor_Dados_Anterior_Itens)
                 End If
             End If
             Call Carrega_Grid_Itens()
