@@ -118,7 +118,7 @@ Partial Public Class frm_Importar_Lancamentos
 
                     ' A positive reduction in the grid wins. Otherwise Validar_Reducao decides,
                     ' and it receives the current Pr_Reducao_ICMS.
-                    If Ds_Grade_Tributaria.Tables(0).Rows(0).Item("NR_PERCENTUAL_RED_ICMS").ToString > 0 Then
+                    If IsNumeric(Ds_Grade_Tributaria.Tables(0).Rows(0).Item("NR_PERCENTUAL_RED_ICMS").ToString) AndAlso Ds_Grade_Tributaria.Tables(0).Rows(0).Item("NR_PERCENTUAL_RED_ICMS").ToString > 0 Then
                         Pr_Reducao_ICMS = Ds_Grade_Tributaria.Tables(0).Rows(0).Item("NR_PERCENTUAL_RED_ICMS").ToString
                     Else
                         Pr_Reducao_ICMS = Validar_Reducao(Me, Cod_Produto, Pr_Reducao_ICMS)
