@@ -431,7 +431,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
                                         End If
                                     End If
                                     '-------------------------------
-                                    If Grade_Tributavel.Tables(0).Rows(0).Item("NR_PERCENTUAL_RED_ICMS").ToString > 0 Then
+                                    If IsNumeric(Grade_Tributavel.Tables(0).Rows(0).Item("NR_PERCENTUAL_RED_ICMS").ToString) AndAlso Grade_Tributavel.Tables(0).Rows(0).Item("NR_PERCENTUAL_RED_ICMS").ToString > 0 Then
                                         '-------------------------------------------------------------------------------
                                         PR_Reducao = Grade_Tributavel.Tables(0).Rows(0).Item("NR_PERCENTUAL_RED_ICMS").ToString
                                         '-------------------------------------------------------------------------------
