@@ -186,7 +186,7 @@ Partial Public Class frm_Ordem_Servico_Simplificado
                                         Descricao_Natureza_Geral = x_DtGrade.Tables(0).Rows(0)("DS_CME_SAIDA").ToString
                                     End If
 
-                                    If x_DtGrade.Tables(0).Rows(0)("NR_PERCENTUAL_RED_ICMS").ToString > 0.0 Then
+                                    If IsNumeric(x_DtGrade.Tables(0).Rows(0)("NR_PERCENTUAL_RED_ICMS").ToString) AndAlso x_DtGrade.Tables(0).Rows(0)("NR_PERCENTUAL_RED_ICMS").ToString > 0.0 Then
                                         _Reducao_Base_ICMS = x_DtGrade.Tables(0).Rows(0)("NR_PERCENTUAL_RED_ICMS").ToString
                                     Else
 #Disable Warning BC42016 ' Conversão de "String" para "Long".
