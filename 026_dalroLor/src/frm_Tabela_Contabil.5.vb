@@ -653,7 +653,7 @@ Partial Public Class frm_Tabela_Contabil
 
             ' The debit account may not equal the credit account. This check exits before the
             ' lookup and does not set e.Cancel.
-            If txt_Conta_Debito.Text.Equals(txt_Conta_Credito.Text) Then
+            If Trim(txt_Conta_Debito.Text) <> "" AndAlso txt_Conta_Debito.Text.Equals(txt_Conta_Credito.Text) Then
 
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Debito, "Conta Contábil já informada a Crédito", ErrorIconAlignment.MiddleLeft)
 
