@@ -9,6 +9,7 @@ Partial Public Class frm_Servicos
     ''' for txt_Codigo. Finally it hands the code back to the calling screen or reloads the record.
     ''' </summary>
     Private Sub Gravar(ByVal Comando As Byte)
+        Dim Tb As New Recordset
         Try
             ' Nothing is saved while the save button is disabled, whatever route called this
             ' method.
@@ -92,7 +93,6 @@ Partial Public Class frm_Servicos
             frm_Principal.st_Status.Text = "Aguarde... Iniciando Gravação."
             Application.DoEvents()
 
-            Dim Tb As New Recordset
             With Tb
                 Dim Qr As String = String.Empty
                 If Tb.State = 1 Then Tb.Close()
@@ -523,10 +523,12 @@ Partial Public Class frm_Servicos
             frm_Principal.st_Status.Text = "Pronto."
 
         Catch Ex As Exception
-            If TbServicos.State = 1 AndAlso Not TbServicos.BOF AndAlso Not TbServicos.EOF Then TbServicos.CancelUpdate()
+            If Tb.State = 1 AndAlso Not Tb.BOF AndAlso Not Tb.EOF Then Tb.CancelUpdate()
             ' The error is reported here and not rethrown, so the caller does not learn that the
             ' save failed.
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+        Finally
+            Fechar_Recordset(Tb)
         End Try
     End Sub
 
