@@ -645,7 +645,7 @@ Public Class frm_Servicos_Aliquota_ISS_Filial
 
     ''' <summary>
     ''' When opened from the registration screen with an item to show, Localizar loads the header,
-    ''' grid and buttons itself, and the method returns before Alinha_Header and the maximize below.
+    ''' grid and buttons itself, and the method returns after aligning the headers and maximizing.
     ''' </summary>
     Private Sub frm_Servicos_Aliquota_ISS_Filial_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         Try
@@ -653,7 +653,9 @@ Public Class frm_Servicos_Aliquota_ISS_Filial
             Select Case AUX_String
                 Case "CHAMOU_CADASTRO"
                     If Codigo_Pesquisado > 0 Then
+                        Call Alinha_Header()
                         Call Localizar()
+                        Me.WindowState = FormWindowState.Maximized
                         Exit Sub
                     End If
             End Select
