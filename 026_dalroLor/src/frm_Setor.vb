@@ -294,7 +294,7 @@ Public Class frm_Setor
             With TbSetor
                 ' This drops a pending AddNew or field edit, so the recordset is not left in edit
                 ' mode for the next save.
-                .CancelUpdate()
+                If .State = 1 AndAlso Not .BOF AndAlso Not .EOF Then .CancelUpdate()
                 Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name)
             End With
         End Try
