@@ -135,7 +135,7 @@ Partial Public Class frm_Financeiro_Conta_Corrente_Transferencias
                                                 $"{Codigo_Usuario}, " &
                                                 $"{Codigo_Usuario}, " &
                                                 "CD_OPERACAO, " &
-                                                $"CAST('{dataValida.ToString("dd/MM/yyyy")}' AS DATE), " &
+                                                $"CAST('{dataValida.ToString("yyyyMMdd")}' AS DATE), " &
                                                 "GETDATE(), " &
                                                 "GETDATE(), " &
                                                 "DS_REFERENTE, " &

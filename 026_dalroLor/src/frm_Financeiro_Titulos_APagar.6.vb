@@ -52,8 +52,8 @@ Partial Public Class frm_Financeiro_Titulos_APagar
             End If
 
             ' The date is worked out from the source entry. It becomes both DT_EMISSAO and
-            ' DT_LANCAMENTO of the copy. The literal is built day-first (dd/MM/yyyy), so the CAST
-            ' only gives the right date when the server session reads dates as day-month-year.
+            ' DT_LANCAMENTO of the copy. The literal is built as yyyyMMdd, which the CAST reads
+            ' the same whatever date format the server session uses.
             Dim Dt_Lancamento = New LancamentoServico(Of Mivorio.Empresarial.BD.Tabelas.Finaceiro.TituloPagar)(RepositorioBaseEmpresarial.ObterInstancia, lbl_Cod.Text).RetornarDataEmissaoConformePeriodoContabil()
 
             frm_Principal.st_Status.Text = "Aguarde... Copiando Registro."
@@ -64,7 +64,7 @@ Partial Public Class frm_Financeiro_Titulos_APagar
                                       "(CD_EMPRESA, CD_FILIAL, CD_FORNECEDOR, CD_CARTEIRA, CD_FORMA_PAGAMENTO, CD_PORTADOR, CD_CONTA_CREDITO, CD_CONTA_DEBITO,     CD_USUARIO,             CD_USUARIOAT,        " &
                                       "DT_EMISSAO,                                           DT_LANCAMENTO,                                        DS_OBS, DS_REFERENTE, DS_ESPECIE, NR_DOCUMENTO, VL_TITULO, CD_HISTORICO, CD_MOEDA, VL_COTACAO, VL_TITULO_MOEDA, CD_ORIGEM_DADOS, CD_TABELA_CONTABIL)" &
                                       "SELECT                                         CD_EMPRESA, CD_FILIAL, CD_FORNECEDOR, CD_CARTEIRA, CD_FORMA_PAGAMENTO, CD_PORTADOR, CD_CONTA_CREDITO, CD_CONTA_DEBITO, " & Codigo_Usuario & ", " & Codigo_Usuario &
-                                      ", CAST('" & Dt_Lancamento.ToString("dd/MM/yyyy") & "' AS DATE), CAST('" & Dt_Lancamento.ToString("dd/MM/yyyy") & "' AS DATE), DS_OBS, DS_REFERENTE, DS_ESPECIE, NR_DOCUMENTO, VL_TITULO, CD_HISTORICO, CD_MOEDA, VL_COTACAO, VL_TITULO_MOEDA, 1              , CD_TABELA_CONTABIL" &
+                                      ", CAST('" & Dt_Lancamento.ToString("yyyyMMdd") & "' AS DATE), CAST('" & Dt_Lancamento.ToString("yyyyMMdd") & "' AS DATE), DS_OBS, DS_REFERENTE, DS_ESPECIE, NR_DOCUMENTO, VL_TITULO, CD_HISTORICO, CD_MOEDA, VL_COTACAO, VL_TITULO_MOEDA, 1              , CD_TABELA_CONTABIL" &
                                       " FROM DBO.TBL_FINANCEIRO_TITULOS_APAGAR WHERE (CD_LANCAMENTO = " & lbl_Cod.Text & ")")
             ' This must be read right after the header insert and before any other insert. Every
             ' copied instalment and cost row below, and Localizar, use it as the new entry's code.

@@ -16,9 +16,9 @@ Partial Public Class frm_NotaFiscal_Entrada
 
             Dim entrada As New Mivorio.Empresarial.Negocios.Faturamento.LancamentoServico(Of Mivorio.Empresarial.Entities.Faturamento.NotaCompra.NotaCompra)(Mivorio.Empresarial.DBO.RepositorioBaseEmpresarial.ObterInstancia, CInt(lbl_Cod.Text))
 
-            ' This date becomes the copy's DT_EMISSAO. It is sent as a dd/MM/yyyy literal and
-            ' parsed by SQL Server's CAST, so the connection's date format must read day before
-            ' month. DT_ENTRADA is still copied unchanged from the source.
+            ' This date becomes the copy's DT_EMISSAO. It is sent as a yyyyMMdd literal, which
+            ' SQL Server's CAST reads the same whatever the connection's date format. DT_ENTRADA is
+            ' still copied unchanged from the source.
             Dim txt_DtEntrada As DateTime = entrada.RetornarDataEmissaoConformePeriodoContabil
 
             ' The header keeps the source's fiscal and value fields. It resets NR_DOCUMENTO to 0,
@@ -30,7 +30,7 @@ Partial Public Class frm_NotaFiscal_Entrada
 
             'Cabeçalho
             ConexaoBd.CnBanco.Execute("INSERT INTO DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA (CD_FILIAL, CD_EMPRESA, CD_FORNECEDOR, CD_TRANSPORTADOR, CD_CARTEIRA, CD_FORMA_PAGAMENTO, CD_FRETE, CD_SINTEGRA,     CD_USUARIO,             CD_USUARIOAT,        DT_EMISSAO,                                           DT_ENTRADA, DT_CADASTRO, DT_ATUALIZACAO, DS_ESPECIE, DS_SERIE, DS_SUBSERIE, DS_OBS, NR_DOCUMENTO, VL_FRETEAP, VL_FRETENF, VL_SEGURO, VL_OUTRAS, VL_OUTRAS_DESPESAS, VL_DESCONTO, CD_LISTA_SERVICO, CD_MENSAGEM, CD_FORNECEDOR_DESTINO_FRETE, CD_STATUS, CD_ORIGEM_DADOS, CD_TABELA_CONTABIL)" &
-                                              "SELECT                                          CD_FILIAL, CD_EMPRESA, CD_FORNECEDOR, CD_TRANSPORTADOR, CD_CARTEIRA, CD_FORMA_PAGAMENTO, CD_FRETE, CD_SINTEGRA, " & Codigo_Usuario & ", " & Codigo_Usuario & ", CAST('" & txt_DtEntrada.ToString("dd/MM/yyyy") & "' AS DATE), DT_ENTRADA, GETDATE(),   GETDATE(),      DS_ESPECIE, DS_SERIE, DS_SUBSERIE, DS_OBS, 0,            VL_FRETEAP, VL_FRETENF, VL_SEGURO, VL_OUTRAS, VL_OUTRAS_DESPESAS, VL_DESCONTO, CD_LISTA_SERVICO, CD_MENSAGEM, CD_FORNECEDOR_DESTINO_FRETE, 1,         1              , CD_TABELA_CONTABIL " &
+                                              "SELECT                                          CD_FILIAL, CD_EMPRESA, CD_FORNECEDOR, CD_TRANSPORTADOR, CD_CARTEIRA, CD_FORMA_PAGAMENTO, CD_FRETE, CD_SINTEGRA, " & Codigo_Usuario & ", " & Codigo_Usuario & ", CAST('" & txt_DtEntrada.ToString("yyyyMMdd") & "' AS DATE), DT_ENTRADA, GETDATE(),   GETDATE(),      DS_ESPECIE, DS_SERIE, DS_SUBSERIE, DS_OBS, 0,            VL_FRETEAP, VL_FRETENF, VL_SEGURO, VL_OUTRAS, VL_OUTRAS_DESPESAS, VL_DESCONTO, CD_LISTA_SERVICO, CD_MENSAGEM, CD_FORNECEDOR_DESTINO_FRETE, 1,         1              , CD_TABELA_CONTABIL " &
                                               "FROM DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA WHERE (CD_ENTRADA = " & lbl_Cod.Text & ")", System.Reflection.Missing.Value)
             ' Busca_Identity runs right after the header insert. Its result becomes CD_ENTRADA for
             ' the copied items, the tax loop and the totals, so no other insert into this table
