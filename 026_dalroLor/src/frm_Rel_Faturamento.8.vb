@@ -168,13 +168,13 @@ Partial Public Class frm_Rel_Faturamento
             End If
 
             If Trim(txt_Vendedor_Indicador_Venda.Text) <> "" Then
-                SqlWhereItem = SqlWhereItem & " AND (CD_VENDEDOR_INDICADOR = '" & Replace(Replace(txt_Vendedor_Indicador_Venda.Text, "'", "''"), ";", "' OR CD_VENDEDOR_INDICADOR = '") & "')"
-                SqlWhereServico = SqlWhereServico & " AND (CD_VENDEDOR_INDICADOR = '" & Replace(Replace(txt_Vendedor_Indicador_Venda.Text, "'", "''"), ";", "' OR CD_VENDEDOR_INDICADOR = '") & "')"
+                SqlWhereItem = SqlWhereItem & " AND (CD_VENDEDOR_INDICADOR = " & Lista_Textos(txt_Vendedor_Indicador_Venda.Text, "CD_VENDEDOR_INDICADOR") & ")"
+                SqlWhereServico = SqlWhereServico & " AND (CD_VENDEDOR_INDICADOR = " & Lista_Textos(txt_Vendedor_Indicador_Venda.Text, "CD_VENDEDOR_INDICADOR") & ")"
             End If
 
             If Trim(txt_Tipo_Pedido.Text) <> "" Then
-                SqlWhereItem = SqlWhereItem & " AND (CD_TIPO_PEDIDO = '" & Replace(Replace(txt_Tipo_Pedido.Text, "'", "''"), ";", "' OR CD_TIPO_PEDIDO = '") & "')"
-                SqlWhereServico = SqlWhereServico & " AND (CD_TIPO_PEDIDO = '" & Replace(Replace(txt_Tipo_Pedido.Text, "'", "''"), ";", "' OR CD_TIPO_PEDIDO = '") & "')"
+                SqlWhereItem = SqlWhereItem & " AND (CD_TIPO_PEDIDO = " & Lista_Textos(txt_Tipo_Pedido.Text, "CD_TIPO_PEDIDO") & ")"
+                SqlWhereServico = SqlWhereServico & " AND (CD_TIPO_PEDIDO = " & Lista_Textos(txt_Tipo_Pedido.Text, "CD_TIPO_PEDIDO") & ")"
             End If
 
             If Trim(txt_Marca.Text) <> "" Then
@@ -183,7 +183,7 @@ Partial Public Class frm_Rel_Faturamento
             End If
 
             If Trim(txt_Tipo.Text) <> "" Then
-                SqlWhereItem = SqlWhereItem & " AND (CD_TIPO = '" & Replace(Replace(txt_Tipo.Text, "'", "''"), ";", "' OR CD_TIPO = '") & "')"
+                SqlWhereItem = SqlWhereItem & " AND (CD_TIPO = " & Lista_Textos(txt_Tipo.Text, "CD_TIPO") & ")"
             End If
 
             frm_Principal.st_Status.Text = "Aguarde... Limpando Tabelas Temporárias."
@@ -232,26 +232,22 @@ Partial Public Class frm_Rel_Faturamento
 
                 Case Else
 
-                    If (Trim(txt_Servico.Text) = "" Or Trim(txt_Produto.Text) <> "" Or cmb_Data_Filtrar.SelectedIndex = 3) Or (Trim(txt_Servico.Text) <> "" Or (Trim(txt_Produto.Text) = "" AndAlso cmb_Data_Filtrar.SelectedIndex <> 3)) Then
-                        frm_Principal.st_Status.Text = "Aguarde... Gerando Dados Produtos."
-                        Application.DoEvents()
+                    frm_Principal.st_Status.Text = "Aguarde... Gerando Dados Produtos."
+                    Application.DoEvents()
 
-                        For Each tabela As String In New String() {
-                            "SRE_REL_PEDIDOS",
-                            "SRE_REL_PEDIDOS_SERVICOS"
-                        }
-                            If tabela = "SRE_REL_PEDIDOS" AndAlso Not (Trim(txt_Servico.Text) = "" Or Trim(txt_Produto.Text) <> "" Or cmb_Data_Filtrar.SelectedIndex = 3) Then Continue For
-                            If tabela = "SRE_REL_PEDIDOS_SERVICOS" AndAlso Not (Trim(txt_Servico.Text) <> "" Or (Trim(txt_Produto.Text) = "" AndAlso cmb_Data_Filtrar.SelectedIndex <> 3)) Then Continue For
-                            ConexaoBd.CnBanco.Execute(RetornarSqlFiltroMultiplasFormasPagamentoFaturamento(cmb_Layout.Text,
-                                                                                                           ObterSqlInserirPedido(),
-                                                                                                           If(tabela = "SRE_REL_PEDIDOS", ObterSqlConsultaPedidoItem(SqlWhereItem), ObterSqlConsultaPedidoServico(SqlWhereServico)),
-                                                                                                           tabela,
-                                                                                                           "TBL_PEDIDOS_FORMAS_PAGAMENTO",
-                                                                                                           "CD_PEDIDO"))
-                        Next
-
-
-                    End If
+                    For Each tabela As String In New String() {
+                        "SRE_REL_PEDIDOS",
+                        "SRE_REL_PEDIDOS_SERVICOS"
+                    }
+                        If tabela = "SRE_REL_PEDIDOS" AndAlso Not (Trim(txt_Servico.Text) = "" Or Trim(txt_Produto.Text) <> "" Or cmb_Data_Filtrar.SelectedIndex = 3) Then Continue For
+                        If tabela = "SRE_REL_PEDIDOS_SERVICOS" AndAlso Not (Trim(txt_Servico.Text) <> "" Or (Trim(txt_Produto.Text) = "" AndAlso cmb_Data_Filtrar.SelectedIndex <> 3)) Then Continue For
+                        ConexaoBd.CnBanco.Execute(RetornarSqlFiltroMultiplasFormasPagamentoFaturamento(cmb_Layout.Text,
+                                                                                                       ObterSqlInserirPedido(),
+                                                                                                       If(tabela = "SRE_REL_PEDIDOS", ObterSqlConsultaPedidoItem(SqlWhereItem), ObterSqlConsultaPedidoServico(SqlWhereServico)),
+                                                                                                       tabela,
+                                                                                                       "TBL_PEDIDOS_FORMAS_PAGAMENTO",
+                                                                                                       "CD_PEDIDO"))
+                    Next
 
             End Select
 
