@@ -192,8 +192,8 @@ Partial Public Class frm_Rel_Financeiro
             End If
 
             If IsNumeric(txt_NrDocumento_Inicial.Text) And IsNumeric(txt_NrDocumento_Final.Text) Then
-                Qr_Sql = Qr_Sql + " AND (NR_DOCUMENTO BETWEEN " & CDec(txt_NrDocumento_Inicial.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & " AND " & CDec(txt_NrDocumento_Final.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
-                Qr_Sql_Cheques = Qr_Sql_Cheques + " AND (NR_DOCUMENTO BETWEEN " & CDec(txt_NrDocumento_Inicial.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & " AND " & CDec(txt_NrDocumento_Final.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
+                Qr_Sql = Qr_Sql + " AND (NR_DOCUMENTO BETWEEN " & Numero_Sql(txt_NrDocumento_Inicial.Text) & " AND " & Numero_Sql(txt_NrDocumento_Final.Text) & ")"
+                Qr_Sql_Cheques = Qr_Sql_Cheques + " AND (NR_DOCUMENTO BETWEEN " & Numero_Sql(txt_NrDocumento_Inicial.Text) & " AND " & Numero_Sql(txt_NrDocumento_Final.Text) & ")"
             End If
 
             If Trim(txt_Moeda.Text) <> "" Then
@@ -429,7 +429,7 @@ Partial Public Class frm_Rel_Financeiro
                             End If
 
                             If IsNumeric(txt_NrDocumento_Inicial.Text) And IsNumeric(txt_NrDocumento_Final.Text) Then
-                                Qr_Sql = Qr_Sql + " AND (NR_DOCUMENTO BETWEEN " & CDec(txt_NrDocumento_Inicial.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & " AND " & CDec(txt_NrDocumento_Final.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
+                                Qr_Sql = Qr_Sql + " AND (NR_DOCUMENTO BETWEEN " & Numero_Sql(txt_NrDocumento_Inicial.Text) & " AND " & Numero_Sql(txt_NrDocumento_Final.Text) & ")"
                             End If
 
                             If Trim(txt_Carteira.Text) <> "" Then

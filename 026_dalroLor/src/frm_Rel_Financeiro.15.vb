@@ -163,8 +163,8 @@ Partial Public Class frm_Rel_Financeiro
                 ' The document range applies only when both bounds are numeric. If either is
                 ' blank, no document filter is added.
                 If IsNumeric(txt_NrDocumento_Inicial.Text) And IsNumeric(txt_NrDocumento_Final.Text) Then
-                    sSql = sSql & " AND (NR_DOCUMENTO BETWEEN " & CDec(txt_NrDocumento_Inicial.Text).ToString(Globalization.CultureInfo.InvariantCulture) & " AND " & CDec(txt_NrDocumento_Final.Text).ToString(Globalization.CultureInfo.InvariantCulture) & ")"
-                    sSql_Adicionar = sSql_Adicionar & " AND (NR_DOCUMENTO BETWEEN " & CDec(txt_NrDocumento_Inicial.Text).ToString(Globalization.CultureInfo.InvariantCulture) & " AND " & CDec(txt_NrDocumento_Final.Text).ToString(Globalization.CultureInfo.InvariantCulture) & ")"
+                    sSql = sSql & " AND (NR_DOCUMENTO BETWEEN " & Numero_Sql(txt_NrDocumento_Inicial.Text) & " AND " & Numero_Sql(txt_NrDocumento_Final.Text) & ")"
+                    sSql_Adicionar = sSql_Adicionar & " AND (NR_DOCUMENTO BETWEEN " & Numero_Sql(txt_NrDocumento_Inicial.Text) & " AND " & Numero_Sql(txt_NrDocumento_Final.Text) & ")"
                 End If
 
                 ' The currency filter goes only into sSql, so cheques are never restricted by
