@@ -124,8 +124,6 @@ Partial Public Class frm_Rel_Materiais
 
                     End If
 
-                    .Close()
-
                     Finally
                         Fechar_Recordset(Rst_TBL_MATERIAIS_SUBGRUPO)
                     End Try
