@@ -244,7 +244,6 @@ Public Class frm_Reprocessar_Custo_Final
     ' INICIO DAS ROTINAS ESPECÍFICAS DO SISTEMA
     '
     Private Sub Reprocessar_Custo_Final()
-        Dim lTrans As Boolean = False
         Try
             Dim lReproc As Boolean = False
             dgv_Principal.EndEdit()
@@ -253,7 +252,6 @@ Public Class frm_Reprocessar_Custo_Final
             Ds_DataSet = Ds_Titulos.Tables(0).GetChanges
             '
             ConexaoBd.CnBanco.BeginTrans()
-            lTrans = True
             For i = 0 To dgv_Principal.RowCount - 1
                 '
                 If Not IsDBNull(dgv_Principal.Rows(i).Cells("X_REPROCESSAR").Value) Then
@@ -292,14 +290,13 @@ Public Class frm_Reprocessar_Custo_Final
                 End If
             Next
             ConexaoBd.CnBanco.CommitTrans()
-            lTrans = False
             '
             If lReproc Then
                 MsgBox("CUSTO FINAL REPROCESSADO COM SUCESSO!", vbExclamation, My.Application.Info.Title)
                 MyBase.Dispose()
             End If
         Catch ex As Exception
-            If lTrans Then Call Transacao_Cancelar(Me)
+            Call Transacao_Cancelar(Me)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
