@@ -56,31 +56,33 @@ Partial Public Class frm_Rel_Materiais
 
         ' Product and subgroup are not added to wherePeriodoFiltrado, because that subquery is
         ' already tied to the outer row by CD_MATERIAL and CD_ENTIDADE.
-        If ObterCodigos(txt_Produto.Text).Length > 0 Then
-            Dim produtos = ObterCodigos(txt_Produto.Text)
+        Dim produtos = ObterCodigos(txt_Produto.Text)
+        If produtos.Length > 0 Then
             where.Append(String.Format(" AND (CONTROLE_ENTREGAS.CD_MATERIAL = {0})", String.Join(" OR CONTROLE_ENTREGAS.CD_MATERIAL = ", produtos)))
             whereSaldoAnterior.Append(String.Format(" AND (CONTROLE_ENTREGAS_ANTERIORES.CD_MATERIAL = {0})", String.Join(" OR CONTROLE_ENTREGAS_ANTERIORES.CD_MATERIAL = ", produtos)))
         End If
 
-        If ObterCodigos(txt_SubGrupo.Text).Length > 0 Then
-            Dim subgrupos = ObterCodigos(txt_SubGrupo.Text)
+        Dim subgrupos = ObterCodigos(txt_SubGrupo.Text)
+        If subgrupos.Length > 0 Then
             ' The subgroup lives on the materials table, so each level names its own materials
             ' alias: MATERIAIS here and MATERIAIS_ENTREGAS_ANTERIORES in the balance subquery.
             where.Append(String.Format(" AND (MATERIAIS.CD_SUBGRUPO = {0})", String.Join(" OR MATERIAIS.CD_SUBGRUPO = ", subgrupos)))
             whereSaldoAnterior.Append(String.Format(" AND (MATERIAIS_ENTREGAS_ANTERIORES.CD_SUBGRUPO = {0})", String.Join(" OR MATERIAIS_ENTREGAS_ANTERIORES.CD_SUBGRUPO = ", subgrupos)))
         End If
 
-        If ObterCodigos(txt_Entidade.Text).Length > 0 Then
-            Dim entidades = ObterCodigos(txt_Entidade.Text)
+        Dim entidades = ObterCodigos(txt_Entidade.Text)
+        If entidades.Length > 0 Then
             where.Append(String.Format(" AND (CONTROLE_ENTREGAS.CD_ENTIDADE = {0})", String.Join(" OR CONTROLE_ENTREGAS.CD_ENTIDADE = ", entidades)))
             whereSaldoAnterior.Append(String.Format(" AND (CONTROLE_ENTREGAS_ANTERIORES.CD_ENTIDADE = {0})", String.Join(" OR CONTROLE_ENTREGAS_ANTERIORES.CD_ENTIDADE = ", entidades)))
         End If
 
         ' Seller and CME codes are combined with AND into one condition. It matches either a
         ' billing invoice directly or another note whose header imported that billing invoice.
-        If ObterCodigos(txt_Vendedor.Text).Length > 0 OrElse ObterCodigos(txt_CME.Text).Length > 0 Then
-            Dim texto_vendedores = If(ObterCodigos(txt_Vendedor.Text).Length = 0, Nothing, String.Join(", ", ObterCodigos(txt_Vendedor.Text)))
-            Dim texto_cmes = If(ObterCodigos(txt_CME.Text).Length = 0, Nothing, String.Join(", ", ObterCodigos(txt_CME.Text)))
+        Dim vendedores = ObterCodigos(txt_Vendedor.Text)
+        Dim cmes = ObterCodigos(txt_CME.Text)
+        If vendedores.Length > 0 OrElse cmes.Length > 0 Then
+            Dim texto_vendedores = If(vendedores.Length = 0, Nothing, String.Join(", ", vendedores))
+            Dim texto_cmes = If(cmes.Length = 0, Nothing, String.Join(", ", cmes))
 
             Dim filtro_vendedores As String = If(texto_vendedores IsNot Nothing, String.Format(" TBL_NOTAS_FATURAMENTO_ITENS.CD_VENDEDOR IN ({0})", texto_vendedores), "")
             Dim filtro_cme As String = If(texto_cmes IsNot Nothing, String.Format(" TBL_NOTAS_FATURAMENTO_ITENS.CD_CME IN ({0})", texto_cmes), "")
@@ -290,9 +292,10 @@ Partial Public Class frm_Rel_Materiais
     ''' example "4;9" gives "CD_GRUPO in(4,9)".
     ''' </summary>
     Private Function RetornarFiltroIn(campo As TextBox, campoTabela As String) As String
-        If ObterCodigos(campo.Text).Length = 0 Then Return ""
+        Dim codigos = ObterCodigos(campo.Text)
+        If codigos.Length = 0 Then Return ""
 
-        Return $"{campoTabela} in({String.Join(",", ObterCodigos(campo.Text))})"
+        Return $"{campoTabela} in({String.Join(",", codigos)})"
     End Function
 
     ''' <summary>
