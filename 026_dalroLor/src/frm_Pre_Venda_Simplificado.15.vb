@@ -199,7 +199,6 @@ Partial Public Class frm_Pre_Venda_Simplificado
 
             End If
 
-            frm_Principal.st_Status.Text = "Pronto."
         Catch Ex As Exception
             X_Falhou = True
             Call Trata_Erros(Ex.Message & Chr(13) & Chr(10) & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name,

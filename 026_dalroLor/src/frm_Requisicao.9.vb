@@ -155,8 +155,6 @@ Partial Public Class frm_Requisicao
                 End With
             End If
 
-            frm_Principal.st_Status.Text = "Pronto."
-
         Catch Ex As Exception
             Falhou = True
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
