@@ -166,10 +166,9 @@ Partial Public Class frm_Tabela_Contabil
                                          IIf(IsNumeric(txt_Historico.Text), txt_Historico.Text, "NULL") & "," & _
                                          IIf(cmb_Multipla_Contabilizacao.SelectedIndex = 1, Codigo_Empresa, "NULL") & "," & _
                                          IIf(Trim(txt_Regra_Contabil.Text).Length > 0, "'" & Replace(txt_Regra_Contabil.Text, "'", "''") & "'", "NULL") & ")")
-                ' Reads the item number back, so lbl_Item now holds a number and the next save of
-                ' this item takes the UPDATE branch. Busca_MaxItem gives the highest item plus one,
-                ' so one is taken off to get the item just inserted.
-                lbl_Item.Text = Busca_MaxItem("CD_ITEM", "TBL_CONTABIL_TABELA_CONTABIL_CONFIGURACAO", "CD_TABELA_CONTABIL = " & lbl_Cod.Text) - 1
+                ' The item number just inserted, so lbl_Item now holds a number and the next save
+                ' of this item takes the UPDATE branch.
+                lbl_Item.Text = str_CdItem + 1
             Else
                 ' A non-numeric account or history box writes NULL, which clears any value stored
                 ' earlier.
