@@ -590,7 +590,7 @@ Partial Public Class frm_Simulador_Venda
             End If
 
             ' Numero_Casas_Decimais_Vl_Unitario chooses 0 to 7 decimals, with group separators,
-            ' for the cost. Any other value gets five decimals further below.
+            ' for the cost. Any other value gets five decimals.
             Select Case Numero_Casas_Decimais_Vl_Unitario
                 Case 0
                     txt_VlCusto_Calculo.Text = Format(CDbl(txt_VlCusto_Calculo.Text), "#0")
@@ -616,6 +616,8 @@ Partial Public Class frm_Simulador_Venda
                 Case 7
                     txt_VlCusto_Calculo.Text = Format(CDbl(txt_VlCusto_Calculo.Text), "#,#######0.0000000")
                     txt_VlCusto_Calculo.Text = Format(CDbl(txt_VlCusto_Calculo.Text), "#,#######0.0000000")
+                Case Else
+                    txt_VlCusto_Calculo.Text = Format(CDbl(txt_VlCusto_Calculo.Text), "#,#####0.00000")
             End Select
 
             ' "Standard" gives group separators and two decimals. The next call reads these texts
@@ -645,7 +647,6 @@ Partial Public Class frm_Simulador_Venda
             txt_PrMargem_Lucro_Minimo.Text = Format(txt_PrMargem_Lucro_Minimo.Text, "Standard")
 
 
-            If Numero_Casas_Decimais_Vl_Unitario < 0 OrElse Numero_Casas_Decimais_Vl_Unitario > 7 Then txt_VlCusto_Calculo.Text = Format(CDbl(txt_VlCusto_Calculo.Text), "#,#####0.00000")
             lbl_VlCusto_Financeiro.Text = Format(lbl_VlCusto_Financeiro.Text, "Standard")
             lbl_VlIcms.Text = Format(lbl_VlIcms.Text, "Standard")
             lbl_VlPis.Text = Format(CDbl(lbl_VlPis.Text), "Standard")

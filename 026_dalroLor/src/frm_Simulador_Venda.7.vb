@@ -141,8 +141,7 @@ Partial Public Class frm_Simulador_Venda
         filtro = ""
         ' With no matching row, the cost field is left unchanged.
         If .RecordCount > 0 Then
-          ' The average cost is fetched whenever the row exists, whatever basis is selected,
-          ' because ed_VlCusto_Medio_Validating reads Vl_Custo_Medio later.
+          ' The average cost is fetched whenever the row exists, whatever basis is selected.
           Vl_Custo_Medio = Busca_CustoMedio(txt_Produto.Text, Codigo_Filial)
           ' The index order is fixed: 0 average cost, 1 replacement cost, 2 final cost, 3 last
           ' purchase value, 4 zero. Any other index, such as -1 with nothing selected, leaves the
@@ -365,10 +364,6 @@ Partial Public Class frm_Simulador_Venda
   Private Sub ed_VlCusto_Medio_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_VlCusto_Calculo.Validating
     Try
       If txt_VlCusto_Calculo.Text = Variaveis.txt_DescCampo Then Exit Sub
-      ' A non-numeric average cost is treated as "0", so the CDbl below does not throw.
-      If IsNumeric(Vl_Custo_Medio) = False Then
-        Vl_Custo_Medio = "0"
-      End If
       ' Desconsidera os cálculos quando a seleção for igual a manual sugerido.
       If cmb_Preco_Sugerido.SelectedIndex <> 4 Then
         If (IsNumeric(txt_VlCusto_Calculo.Text)) Then
