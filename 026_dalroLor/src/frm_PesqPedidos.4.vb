@@ -3,7 +3,7 @@ Partial Public Class frm_PesqPedidos
 
     ''' <summary>
     ''' Hands the picked order or orders back to the screen named in frm_Chamou, then closes.
-    ''' First_Select is cleared on entry and set back to True before Close, so the dispatch runs
+    ''' First_Select is cleared once a row is there to pick and set back to True before Close, so the dispatch runs
     ''' only while it is True.
     ''' </summary>
     Private Sub Selecionar()
@@ -11,13 +11,12 @@ Partial Public Class frm_PesqPedidos
             Call Loading_Inicia()
 
             If First_Select Then
-                First_Select = False
-
                 If dgv_Pesquisa.RowCount <= 0 Then
                     Call Loading_Fim()
-                    First_Select = True
                     Exit Sub
                 End If
+
+                First_Select = False
 
                 st_Pesquisa.Text = "Aguarde... Selecionando Dados."
 
