@@ -81,13 +81,9 @@ Partial Public Class frm_Pre_Calculo_Importacao
             ' steps further below skip the assignment and keep their earlier values.
             If CDbl(txt_VlTotal.Text) > 0 Then
                 txt_VlIPI.Text = CDbl(txt_VlTotal.Text) * CDbl(txt_PrIPI.Text) / 100
-            Else
-                txt_VlIPI.Text = 0
-            End If
-
-            If CDbl(txt_VlTotal.Text) > 0 Then
                 txt_VlII.Text = CDbl(txt_VlTotal.Text) * CDbl(txt_PrII.Text) / 100
             Else
+                txt_VlIPI.Text = 0
                 txt_VlII.Text = 0
             End If
 
