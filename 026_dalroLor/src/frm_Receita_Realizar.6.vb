@@ -99,11 +99,11 @@ Partial Public Class frm_Receita_Realizar
                 ' keep the OR list from binding with the surrounding ANDs. Text with no digits
                 ' leaves "= )" in the statement. The database then rejects it and the error lands
                 ' in the Catch.
-                Ds_filtro_Filial_Entradas += " AND (CD_EMPRESA = " & Replace(Regex.Replace(Regex.Replace(txt_Empresa.Text, "[^0-9;\s]", ""), "[;\s]+", ";").Trim(";"c), ";", " OR CD_EMPRESA = ") & ")"
+                Ds_filtro_Filial_Entradas += " AND (CD_EMPRESA = " & Lista_Codigos_Ou(txt_Empresa.Text, "CD_EMPRESA") & ")"
                 ' The same list is appended to the payment-date filter, so both filters always
                 ' carry identical company, branch and cost-centre restrictions and differ only in
                 ' the date column.
-                Ds_filtro_Filial_Pagamentos += " AND (CD_EMPRESA = " & Replace(Regex.Replace(Regex.Replace(txt_Empresa.Text, "[^0-9;\s]", ""), "[;\s]+", ";").Trim(";"c), ";", " OR CD_EMPRESA = ") & ")"
+                Ds_filtro_Filial_Pagamentos += " AND (CD_EMPRESA = " & Lista_Codigos_Ou(txt_Empresa.Text, "CD_EMPRESA") & ")"
                 ' The caption uses the text as typed plus the name in lbl_Empresa, not the
                 ' stripped list. Each fragment closes a single-quoted literal, appends Chr(13) and
                 ' reopens the literal. The accumulated text therefore reads as intended only
@@ -115,8 +115,8 @@ Partial Public Class frm_Receita_Realizar
             If (Trim(txt_Filial.Text) <> "") Then
                 ' Same stripping and OR expansion as the company filter. Example: "2;7" gives
                 ' "(CD_FILIAL = 2 OR CD_FILIAL = 7)".
-                Ds_filtro_Filial_Entradas += " AND (CD_FILIAL = " & Replace(Regex.Replace(Regex.Replace(txt_Filial.Text, "[^0-9;\s]", ""), "[;\s]+", ";").Trim(";"c), ";", " OR CD_FILIAL = ") & ")"
-                Ds_filtro_Filial_Pagamentos += " AND (CD_FILIAL = " & Replace(Regex.Replace(Regex.Replace(txt_Filial.Text, "[^0-9;\s]", ""), "[;\s]+", ";").Trim(";"c), ";", " OR CD_FILIAL = ") & ")"
+                Ds_filtro_Filial_Entradas += " AND (CD_FILIAL = " & Lista_Codigos_Ou(txt_Filial.Text, "CD_FILIAL") & ")"
+                Ds_filtro_Filial_Pagamentos += " AND (CD_FILIAL = " & Lista_Codigos_Ou(txt_Filial.Text, "CD_FILIAL") & ")"
                 Ds_Filtro_Relatorio += "' & Chr(13) & 'Filial: " & txt_Filial.Text & " - " & lbl_Filial.Text
             End If
 
@@ -125,8 +125,8 @@ Partial Public Class frm_Receita_Realizar
                 ' Same stripping and OR expansion. The cost-centre filter limits which rows are
                 ' inserted, so the prefix totals computed later only see the cost centres listed
                 ' here.
-                Ds_filtro_Filial_Entradas += " AND (CD_CENTRO_CUSTO = " & Replace(Regex.Replace(Regex.Replace(txt_Centro_Custo.Text, "[^0-9;\s]", ""), "[;\s]+", ";").Trim(";"c), ";", " OR CD_CENTRO_CUSTO = ") & ")"
-                Ds_filtro_Filial_Pagamentos += " AND (CD_CENTRO_CUSTO = " & Replace(Regex.Replace(Regex.Replace(txt_Centro_Custo.Text, "[^0-9;\s]", ""), "[;\s]+", ";").Trim(";"c), ";", " OR CD_CENTRO_CUSTO = ") & ")"
+                Ds_filtro_Filial_Entradas += " AND (CD_CENTRO_CUSTO = " & Lista_Codigos_Ou(txt_Centro_Custo.Text, "CD_CENTRO_CUSTO") & ")"
+                Ds_filtro_Filial_Pagamentos += " AND (CD_CENTRO_CUSTO = " & Lista_Codigos_Ou(txt_Centro_Custo.Text, "CD_CENTRO_CUSTO") & ")"
                 Ds_Filtro_Relatorio += "' & Chr(13) & 'Centro de Custo: " & txt_Centro_Custo.Text & " - " & lbl_Centro_Custo.Text
             End If
 
@@ -715,5 +715,15 @@ Partial Public Class frm_Receita_Realizar
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Keeps only digits, semicolons and spaces, treats each run of semicolons and spaces as one
+    ''' separator, drops empty terms and joins the codes as an OR chain on one column. Example:
+    ''' "1; 3 5;" with CD_EMPRESA gives "1 OR CD_EMPRESA = 3 OR CD_EMPRESA = 5", which the caller's
+    ''' "(CD_EMPRESA = ...)" completes. Text with no digits gives "".
+    ''' </summary>
+    Private Function Lista_Codigos_Ou(ByVal Codigos As String, ByVal Campo As String) As String
+        Return Replace(Regex.Replace(Regex.Replace(Codigos, "[^0-9;\s]", ""), "[;\s]+", ";").Trim(";"c), ";", " OR " & Campo & " = ")
+    End Function
 
 End Class
