@@ -415,19 +415,14 @@ Public Class frm_Recalcula_Lancamentos_Financeiros
     ''' (10,11,10)".
     ''' </summary>
     Private Sub UpdateCalculaLimiteCredito(lancamentos As List(Of Integer), comando As Boolean)
-        Try
-            Dim repositorio As New RepositorioEmpresarial()
+        ' The error is left to the caller, which reports it and does not report success.
+        Dim repositorio As New RepositorioEmpresarial()
 
-            Dim lancamentosIn As String = String.Join(",", lancamentos)
+        Dim lancamentosIn As String = String.Join(",", lancamentos)
 
-            Dim sql As String = $"UPDATE TBL_FINANCEIRO_TITULOS_ARECEBER Set TBL_FINANCEIRO_TITULOS_ARECEBER.X_MOVIMENTA_LIMITE_CREDITO = {If(comando, "1", "0")} WHERE CD_NOTA_FATURAMENTO In ({lancamentosIn})"
+        Dim sql As String = $"UPDATE TBL_FINANCEIRO_TITULOS_ARECEBER Set TBL_FINANCEIRO_TITULOS_ARECEBER.X_MOVIMENTA_LIMITE_CREDITO = {If(comando, "1", "0")} WHERE CD_NOTA_FATURAMENTO In ({lancamentosIn})"
 
-            repositorio.Query(sql)
-
-        Catch eErro As Exception
-            ' The error is left to the caller, which reports it and does not report success.
-            Throw
-        End Try
+        repositorio.Query(sql)
     End Sub
 
     Private Sub Recalcula_Limite_Credito_Contas_Receber_Notas_Faturamento()
