@@ -46,9 +46,7 @@ Partial Public Class frm_Orcamentos
                     Do While Not .EOF
                         ' Each sales invoice row adds one line: "Nota Fiscal de Venda Nr.: X", a
                         ' tab, then "Lançamento Nr.: Y" and a line break.
-                        If IsNumeric(.Fields("NR_DOCUMENTO").Value) = True And String.IsNullOrEmpty(Lancamentos) Then
-                            Lancamentos = "Nota Fiscal de Venda Nr.: " & .Fields("NR_DOCUMENTO").Value & vbTab
-                        ElseIf IsNumeric(.Fields("NR_DOCUMENTO").Value) Then
+                        If IsNumeric(.Fields("NR_DOCUMENTO").Value) = True Then
                             Lancamentos &= "Nota Fiscal de Venda Nr.: " & .Fields("NR_DOCUMENTO").Value & vbTab
                         End If
                         If Trim(Lancamentos) <> "" Then

@@ -32,9 +32,7 @@ Partial Public Class frm_Orcamentos_Balcao
                     While Not .EOF
                         ' Each invoice adds its number, then a tab, then its entry number and
                         ' CRLF, giving one line per invoice.
-                        If IsNumeric(.Fields("NR_DOCUMENTO").Value) And String.IsNullOrEmpty(Qt_Orc) Then
-                            Qt_Orc = "Nota Fiscal de Venda Nr.: " & .Fields("NR_DOCUMENTO").Value & Chr(9)
-                        ElseIf IsNumeric(.Fields("NR_DOCUMENTO").Value) Then
+                        If IsNumeric(.Fields("NR_DOCUMENTO").Value) Then
                             Qt_Orc = Qt_Orc & "Nota Fiscal de Venda Nr.: " & .Fields("NR_DOCUMENTO").Value & Chr(9)
                         End If
                         If Trim(Qt_Orc) <> "" Then
