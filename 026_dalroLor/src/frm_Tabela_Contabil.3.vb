@@ -409,35 +409,31 @@ Partial Public Class frm_Tabela_Contabil
     End Sub
 
     Private Sub Seta_Empresa()
-        Try
-            Dim Comando As String = String.Empty
-            Dim TbDetalhamento As New Recordset
-            With TbDetalhamento
-                .ActiveConnection = CnBanco
-                ' A client-side cursor gives a real RecordCount, which the check below relies on.
-                .CursorLocation = CursorLocationEnum.adUseClient
-                If .State = 1 Then .Close()
-                Comando = "SELECT * FROM DBO.TBL_CONTABIL_TABELA_CONTABIL_CONFIGURACAO " &
-                          "WHERE CD_TABELA_CONTABIL = " & lbl_Cod.Text & " AND CD_EMPRESA IS NULL"
-                Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbDetalhamento, Comando)
-                ' Each row without a company is updated by table and item code, one statement per
-                ' row, to the company of the current session.
-                If .RecordCount > 0 Then
-                    Do While Not .EOF
-                        CnBanco.Execute("UPDATE DBO.TBL_CONTABIL_TABELA_CONTABIL_CONFIGURACAO SET " &
-                                       "CD_EMPRESA = " & Codigo_Empresa &
-                                       " WHERE CD_TABELA_CONTABIL = " & TbDetalhamento.Fields("CD_TABELA_CONTABIL").Value &
-                                       " AND CD_ITEM = " & TbDetalhamento.Fields("CD_ITEM").Value)
-                        .MoveNext()
-                    Loop
-                End If
+        Dim Comando As String = String.Empty
+        Dim TbDetalhamento As New Recordset
+        With TbDetalhamento
+            .ActiveConnection = CnBanco
+            ' A client-side cursor gives a real RecordCount, which the check below relies on.
+            .CursorLocation = CursorLocationEnum.adUseClient
+            If .State = 1 Then .Close()
+            Comando = "SELECT * FROM DBO.TBL_CONTABIL_TABELA_CONTABIL_CONFIGURACAO " &
+                      "WHERE CD_TABELA_CONTABIL = " & lbl_Cod.Text & " AND CD_EMPRESA IS NULL"
+            Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbDetalhamento, Comando)
+            ' Each row without a company is updated by table and item code, one statement per
+            ' row, to the company of the current session.
+            If .RecordCount > 0 Then
+                Do While Not .EOF
+                    CnBanco.Execute("UPDATE DBO.TBL_CONTABIL_TABELA_CONTABIL_CONFIGURACAO SET " &
+                                   "CD_EMPRESA = " & Codigo_Empresa &
+                                   " WHERE CD_TABELA_CONTABIL = " & TbDetalhamento.Fields("CD_TABELA_CONTABIL").Value &
+                                   " AND CD_ITEM = " & TbDetalhamento.Fields("CD_ITEM").Value)
+                    .MoveNext()
+                Loop
+            End If
 
-                .Close()
-                TbDetalhamento = Nothing
-            End With
-        Catch ex As Exception
-            Throw
-        End Try
+            .Close()
+            TbDetalhamento = Nothing
+        End With
     End Sub
 
     ''' <summary>
