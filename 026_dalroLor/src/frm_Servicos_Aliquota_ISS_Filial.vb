@@ -650,17 +650,16 @@ Public Class frm_Servicos_Aliquota_ISS_Filial
     Private Sub frm_Servicos_Aliquota_ISS_Filial_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         Try
             Dim AUX_String As String = frm_Nome
+            Call Alinha_Header()
             Select Case AUX_String
                 Case "CHAMOU_CADASTRO"
                     If Codigo_Pesquisado > 0 Then
-                        Call Alinha_Header()
                         Call Localizar()
                         Me.WindowState = FormWindowState.Maximized
                         Exit Sub
                     End If
             End Select
 
-            Call Alinha_Header()
             Call Carrega_Dados_Cabecalho()
             Call Carrega_Grid_Itens()
 
