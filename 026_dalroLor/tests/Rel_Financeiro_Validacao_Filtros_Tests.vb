@@ -1,6 +1,5 @@
 Imports System.ComponentModel
 Imports System.Globalization
-Imports System.Reflection
 Imports System.Threading
 Imports dalroLor
 
@@ -16,9 +15,7 @@ Public Class Rel_Financeiro_Validacao_Filtros_Tests
         Return Tela_Teste.Na_Filial(Esquema, Tabelas, AddressOf Tela_Teste.Sem_Dialeto,
             Sub()
                 Thread.CurrentThread.CurrentCulture = New CultureInfo("pt-BR")
-                Dim Formularios = Tela_Teste.Formularios()
-                Dim Principal = Formularios.GetType().GetField("m_frm_Principal", BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Formularios)
-                Dim Erros = CType(GetType(frm_Principal).GetProperty("ErrorProvider", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(Principal), ErrorProvider)
+                Dim Erros = Tela_Teste.Erros_Principal()
                 Using Tela = Tela_Teste.Desenhada(Of frm_Rel_Financeiro)()
                     Acao(Tela, Erros)
                 End Using

@@ -9,13 +9,6 @@ Imports dalroLor
 ''' </summary>
 Public Class Rel_Materiais_Filtros_Tests
 
-    ''' <summary>The main window's ErrorProvider, which the report's fields are marked on.</summary>
-    Private Shared Function Erros() As ErrorProvider
-        Dim Forms = Tela_Teste.Formularios()
-        Dim Principal = Forms.GetType().GetField("m_frm_Principal", BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Forms)
-        Return CType(GetType(frm_Principal).GetProperty("ErrorProvider", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(Principal), ErrorProvider)
-    End Function
-
     ''' <summary>Types the text into the field and leaves it (its Validating); gives whether focus was held.</summary>
     Private Shared Function Sair_Do_Campo(Campo As TextBox, Texto As String) As Boolean
         ' GotFocus (ComFocus) keeps the text the field had, so an unchanged field is not checked again.
@@ -42,9 +35,9 @@ Public Class Rel_Materiais_Filtros_Tests
                 Using Tela = Tela_Teste.Desenhada(Of frm_Rel_Materiais)()
                     Dim Natureza = Tela_Teste.Achar(Of TextBox)(Tela, "txt_CME")
                     Segurou = Sair_Do_Campo(Natureza, "99")
-                    Erro_Errado = Erros().GetError(Natureza)
+                    Erro_Errado = Tela_Teste.Erros_Principal().GetError(Natureza)
                     Sair_Do_Campo(Natureza, "")
-                    Erro_Vazio = Erros().GetError(Natureza)
+                    Erro_Vazio = Tela_Teste.Erros_Principal().GetError(Natureza)
                 End Using
             End Sub)
         Assert.True(Segurou)

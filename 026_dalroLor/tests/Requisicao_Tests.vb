@@ -12,13 +12,6 @@ Public Class Requisicao_Tests
         GetType(frm_Requisicao).GetField(Campo, BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(Tela, Valor)
     End Sub
 
-    ''' <summary>The main window's ErrorProvider, where the screen marks its fields.</summary>
-    Private Shared Function Icones() As ErrorProvider
-        Dim Forms = Tela_Teste.Formularios()
-        Dim Principal = Forms.GetType().GetField("m_frm_Principal", BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Forms)
-        Return CType(GetType(frm_Principal).GetProperty("ErrorProvider", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(Principal), ErrorProvider)
-    End Function
-
     ''' <summary>
     ''' The branch checks work orders on its SKC server, which can't be reached, and the accounting account asks for a
     ''' work order. The user fills customer 1, branch 1 and both dates, leaves the work order blank and saves: the save
@@ -54,7 +47,7 @@ Public Class Requisicao_Tests
                     Achar(Of TextBox)(Tela, "txt_DtEntrega").Text = "10/11/2026"
                     Achar(Of TextBox)(Tela, "txt_Ordem_Trabalho").Text = ""
                     GetType(frm_Requisicao).GetMethod("Gravar", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Tela, {CByte(0)})
-                    Marca = Icones().GetError(Achar(Of TextBox)(Tela, "txt_Ordem_Trabalho"))
+                    Marca = Tela_Teste.Erros_Principal().GetError(Achar(Of TextBox)(Tela, "txt_Ordem_Trabalho"))
                 End Using
             End Sub)
         Assert.Contains(Mensagens, Function(m) m IsNot Nothing AndAlso m.Contains("Existem Campos que ainda não Foram Válidados"))

@@ -66,6 +66,13 @@ Friend Module Tela_Teste
         GetType(Form).GetConstructor(Type.EmptyTypes).Invoke(Principal, Nothing)
         GetType(frm_Principal).GetMethod("InitializeComponent", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Principal, Nothing)
         Definir_Principal(Principal)
+        Return Erros_Principal()
+    End Function
+
+    ''' <summary>The ErrorProvider of the main window that is the program's default instance.</summary>
+    Public Function Erros_Principal() As ErrorProvider
+        Dim Forms = Formularios()
+        Dim Principal = Forms.GetType().GetField("m_frm_Principal", BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Forms)
         Return CType(GetType(frm_Principal).GetProperty("ErrorProvider", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(Principal), ErrorProvider)
     End Function
 
