@@ -101,6 +101,8 @@ Partial Public Class frm_Materiais_Etiquetas
     ''' </summary>
     Private Sub txt_Produto_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Produto.Validating
 
+        Dim rs As New Recordset
+
         Try
 
             Try
@@ -119,7 +121,6 @@ Partial Public Class frm_Materiais_Etiquetas
                     ' DoEvents lets the status text repaint before the query blocks the UI thread.
                     Application.DoEvents()
 
-                    Dim rs As New Recordset
                     Dim cmd As String
                     With rs
                         .ActiveConnection = CnBanco
@@ -132,7 +133,7 @@ Partial Public Class frm_Materiais_Etiquetas
                         ' the current Codigo_Filial. Spaces are removed and the list is wrapped in
                         ' ';' so that only whole entries match. For example, "1, 12" becomes
                         ' ";1;12;", which matches branch 12 but not branch 2.
-                        cmd = "SELECT DS_MATERIAL FROM DBO.SEL_MATERIAIS WHERE CD_MATERIAL = " & txt_Produto.Text & " AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '' OR ';' + REPLACE(CD_FILIAL_MATERIAL,' ','') + ';' LIKE '%;" & Codigo_Filial & ";%')"
+                        cmd = "SELECT DS_MATERIAL FROM DBO.SEL_MATERIAIS WHERE CD_MATERIAL = " & txt_Produto.Text & " AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '' OR ';' + REPLACE(REPLACE(CD_FILIAL_MATERIAL,' ',''),',',';') + ';' LIKE '%;" & Codigo_Filial & ";%')"
 
                         Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rs, cmd)
 
@@ -167,6 +168,10 @@ Partial Public Class frm_Materiais_Etiquetas
                 ' Errors from the query or from reading the field end up here. The field is left
                 ' without e.Cancel, so focus can leave it.
                 Call Trata_Erros(ex.Message & ControlChars.CrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+
+            Finally
+
+                Fechar_Recordset(rs)
 
             End Try
 
@@ -239,6 +244,8 @@ Partial Public Class frm_Materiais_Etiquetas
     ''' </summary>
     Private Sub txt_SubGrupo_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_SubGrupo.Validating
 
+        Dim rs As New Recordset
+
         Try
 
             If txt_SubGrupo.Text = txt_DescCampo Then Exit Sub
@@ -249,7 +256,6 @@ Partial Public Class frm_Materiais_Etiquetas
 
                 Application.DoEvents()
 
-                Dim rs As New Recordset
                 Dim cmd As String
                 With rs
                     .ActiveConnection = CnBanco
@@ -280,6 +286,10 @@ Partial Public Class frm_Materiais_Etiquetas
         Catch ex As Exception
 
             Call Trata_Erros(ex.Message & ControlChars.CrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+
+        Finally
+
+            Fechar_Recordset(rs)
 
         End Try
 
@@ -339,6 +349,8 @@ Partial Public Class frm_Materiais_Etiquetas
     ''' </summary>
     Private Sub txt_Grupo_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Grupo.Validating
 
+        Dim rs As New Recordset
+
         Try
 
             If txt_Grupo.Text = txt_DescCampo Then Exit Sub
@@ -349,7 +361,6 @@ Partial Public Class frm_Materiais_Etiquetas
 
                 Application.DoEvents()
 
-                Dim rs As New Recordset
                 Dim cmd As String
                 With rs
                     .ActiveConnection = CnBanco
@@ -378,6 +389,10 @@ Partial Public Class frm_Materiais_Etiquetas
         Catch ex As Exception
 
             Call Trata_Erros(ex.Message & ControlChars.CrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+
+        Finally
+
+            Fechar_Recordset(rs)
 
         End Try
 
@@ -437,6 +452,8 @@ Partial Public Class frm_Materiais_Etiquetas
     ''' </summary>
     Private Sub txt_Marca_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Marca.Validating
 
+        Dim rs As New Recordset
+
         Try
 
             If txt_Marca.Text = txt_DescCampo Then Exit Sub
@@ -447,7 +464,6 @@ Partial Public Class frm_Materiais_Etiquetas
 
                 Application.DoEvents()
 
-                Dim rs As New Recordset
                 Dim cmd As String
                 With rs
                     .ActiveConnection = CnBanco
@@ -476,6 +492,10 @@ Partial Public Class frm_Materiais_Etiquetas
         Catch ex As Exception
 
             Call Trata_Erros(ex.Message & ControlChars.CrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+
+        Finally
+
+            Fechar_Recordset(rs)
 
         End Try
 
@@ -541,6 +561,8 @@ Partial Public Class frm_Materiais_Etiquetas
     ''' </summary>
     Private Sub txt_Classificacao_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Classificacao.Validating
 
+        Dim rs As New Recordset
+
         Try
 
             If txt_Classificacao.Text = txt_DescCampo Then Exit Sub
@@ -551,7 +573,6 @@ Partial Public Class frm_Materiais_Etiquetas
 
                 Application.DoEvents()
 
-                Dim rs As New Recordset
                 Dim cmd As String
                 With rs
                     .ActiveConnection = CnBanco
@@ -580,6 +601,10 @@ Partial Public Class frm_Materiais_Etiquetas
         Catch ex As Exception
 
             Call Trata_Erros(ex.Message & ControlChars.CrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+
+        Finally
+
+            Fechar_Recordset(rs)
 
         End Try
 
