@@ -34,13 +34,15 @@ Partial Public Class frm_PesqMateriais_Gravar_Ordem_Compra_Itens
 
     Private Sub Carrega_Configuracoes_Filial()
 
+        Dim Rst As New ADODB.Recordset
+
         Try
 
             st_Pesquisa.Text = "Aguarde... Carregando Configurações Filial."
             ' DoEvents lets the status label repaint before the query blocks the UI thread.
             Application.DoEvents()
 
-            Dim Rst As New ADODB.Recordset, SQL As String
+            Dim SQL As String
 
             ' A client-side cursor is what makes RecordCount below return the real row count; a
             ' server-side forward-only cursor would report -1.
@@ -81,6 +83,8 @@ Partial Public Class frm_PesqMateriais_Gravar_Ordem_Compra_Itens
 
         Catch Ex As Exception
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            Fechar_Recordset(Rst)
         End Try
 
     End Sub
