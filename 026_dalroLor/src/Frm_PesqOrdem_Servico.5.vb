@@ -32,7 +32,7 @@ Partial Public Class frm_PesqOrdem_Servico
                                             Next
                                             ' Drops the trailing separator, so rows 12 and 15 give
                                             ' "12;15;" and then "12;15".
-                                            rControl3.Text = Mid(rControl3.Text, 1, Len(rControl3.Text) - 1)
+                                            If Len(rControl3.Text) > 0 Then rControl3.Text = Mid(rControl3.Text, 1, Len(rControl3.Text) - 1)
                                             Provider_Erro(frm_Principal.ErrorProvider,
                                             rControl3, "", ErrorIconAlignment.MiddleLeft)
                                         Case lbl_Relatorio
