@@ -84,6 +84,8 @@ Partial Public Class frm_Requisicao
                 MsgBox("Atenção Orçamento-Dav já gerado com essa Requisição!" & vbCrLf &
                        "Código do Lançamento do Orçamento: " & TbOrcamento.Fields("CD_ORCAMENTO").Value,
                        vbExclamation, My.Application.Info.Title)
+                TbOrcamento.Close()
+                TbOrcamento = Nothing
                 Exit Sub
             End If
 
