@@ -419,7 +419,7 @@ Partial Public Module Funcoes
                    & " FROM DBO.SEL_MATERIAIS_CARTEIRA_AUTORIZADAS" _
                    & " WHERE CD_MATERIAL  = " & codigo
 
-                Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod().Name, "Formulario As Form", 0, Rst_Material_Carteira, Sql)
+                Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod().Name, Formulario.Name, 0, Rst_Material_Carteira, Sql)
 
                 Sql = String.Empty
 
