@@ -114,8 +114,8 @@ Partial Public Module Funcoes
 			Return X_Restricao
 		Catch ex As Exception
 			Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, "", Nothing)
-			' On any error the order is reported as free of restrictions.
-			Return False
+			' On any error the order is reported as restricted.
+			Return True
 		End Try
 	End Function
 
@@ -361,6 +361,7 @@ Partial Public Module Funcoes
 					' OR CD_MATERIAL = 5 OR  CD_MATERIAL = 7".
 					If Trim(DsMateriais) <> "" Then DsMateriais = Mid(DsMateriais, 1, Len(DsMateriais) - 4)
 				End If
+				Rst.Close()
 				Rst = Nothing
 			End If
 
