@@ -111,7 +111,7 @@ Partial Public Module Funcoes
                                     If Vetor(I).IndexOf("#") >= 0 Then
                                         Complemento = Replace(Vetor(I), "#", "")
                                         For X = 0 To .Fields.Count - 1
-                                            Complemento = Replace(Complemento, "@" & .Fields(X).Name, .Fields(X).Value)
+                                            Complemento = Regex.Replace(Complemento, "@" & .Fields(X).Name & "\b", CStr(.Fields(X).Value).Replace("$", "$$"))
                                         Next
                                         ' Step order matters. Periods go before commas become
                                         ' decimal points, and semicolons become commas last so
@@ -187,6 +187,7 @@ Partial Public Module Funcoes
                                 ' then "@VL_FCP_ICMS e @VL_FCP_ST".
                                 DS_REGRA_OBS_NF = Replace(DS_REGRA_OBS_NF, "VL_FCP", "VL_FCP_ICMS")
                                 DS_REGRA_OBS_NF = Replace(DS_REGRA_OBS_NF, "VL_FCP_ICMS_ST", "VL_FCP_ST")
+                                DS_REGRA_OBS_NF = Replace(DS_REGRA_OBS_NF, "VL_FCP_ICMS_ICMS", "VL_FCP_ICMS")
                                 ' @AL_FCP_ST must be replaced before @AL_FCP. @AL_FCP is a prefix
                                 ' of it, so the shorter one would otherwise leave a stray "_ST"
                                 ' after the rate.
@@ -246,14 +247,10 @@ Partial Public Module Funcoes
                             ' the rule is appended once at the end, so a saved observation does
                             ' not get it twice. Example: observation "A B" with rule "B" gives "A
                             ' B", which the final cleanup makes "A B".
-                            ChParaAdicionar = Replace(Ds_Observacao, DS_REGRA_OBS_NF, "")
+                            ChParaAdicionar = Replace(If(Trim(DS_REGRA_OBS_NF2) = "", Ds_Observacao, DS_REGRA_OBS_NF2), DS_REGRA_OBS_NF, "")
                             ChParaAdicionar = Replace(ChParaAdicionar, " " & DS_REGRA_OBS_NF, "")
                             ChParaAdicionar = ChParaAdicionar & " " & DS_REGRA_OBS_NF
-                            If Trim(DS_REGRA_OBS_NF2) = "" Then
-                                DS_REGRA_OBS_NF2 = ChParaAdicionar
-                            Else
-                                DS_REGRA_OBS_NF2 = DS_REGRA_OBS_NF2 & " " & ChParaAdicionar
-                            End If
+                            DS_REGRA_OBS_NF2 = ChParaAdicionar
                         End If
 
                         .MoveNext()
@@ -379,13 +376,13 @@ Partial Public Module Funcoes
                                 End If
 
                                 ' Unlike product rules, service text skips the period and comma
-                                ' conversion and Get_Calculo_SQL, and is not merged with
-                                ' Ds_Observacao. DS_REGRA_OBS_NF1 ends up as a space followed by
-                                ' the rule.
+                                ' conversion and Get_Calculo_SQL. Ds_Observacao is taken in only
+                                ' when no product rule produced text, otherwise DS_REGRA_OBS_NF1
+                                ' ends up as a space followed by the rule.
                                 If Trim(DS_REGRA_OBS_NF) <> "" Then
                                     frm_Principal.st_Status.Text = "Aguarde... Pesquisando Regra Observações Impostos."
                                     Application.DoEvents()
-                                    DS_REGRA_OBS_NF1 = Replace("", DS_REGRA_OBS_NF, "")
+                                    DS_REGRA_OBS_NF1 = Replace(If(Trim(DS_REGRA_OBS_NF2) = "", Ds_Observacao, ""), DS_REGRA_OBS_NF, "")
                                     DS_REGRA_OBS_NF1 = DS_REGRA_OBS_NF1 & " " & DS_REGRA_OBS_NF
                                     If Trim(DS_REGRA_OBS_NF2) = "" Then
                                         DS_REGRA_OBS_NF2 = DS_REGRA_OBS_NF1
