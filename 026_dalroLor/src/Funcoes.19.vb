@@ -27,9 +27,10 @@ Partial Module Funcoes
         Dim Vl_Seguro As String = "0"
         Dim Vl_Desconto As String = "0"
 
+        Dim RsAux As New ADODB.Recordset
+
         Try
             Dim Vl_Matriz() As String
-            Dim RsAux As New ADODB.Recordset
             Dim Sql As String = ""
 
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Regra Observações Impostos."
@@ -132,16 +133,12 @@ Partial Module Funcoes
                         If Trim(Texto_OBS) <> "" Then
                             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Regra Observações Impostos."
                             Application.DoEvents()
-                            Aux_OBS = Ds_Observacao
+                            Aux_OBS = If(Trim(Ds_Observacao_Regras_Impostos) = "", Ds_Observacao, Ds_Observacao_Regras_Impostos)
                             ' Takes an earlier copy of this text out of the note before appending
                             ' it, so running again does not repeat it.
                             Aux_OBS = Replace(Aux_OBS, " " & Texto_OBS, "")
                             Aux_OBS = Aux_OBS & " " & Texto_OBS
-                            If Trim(Ds_Observacao_Regras_Impostos) = "" Then
-                                Ds_Observacao_Regras_Impostos = Aux_OBS
-                            Else
-                                Ds_Observacao_Regras_Impostos = Ds_Observacao_Regras_Impostos & " " & Aux_OBS
-                            End If
+                            Ds_Observacao_Regras_Impostos = Aux_OBS
                         End If
                         .MoveNext()
                     Loop
@@ -161,6 +158,7 @@ Partial Module Funcoes
             frm_Principal.st_Status.Text = "Pronto."
             Get_Regra_OBS_Tipo_DOC = Aux_OBS
         Catch ex As Exception
+            Fechar_Recordset(RsAux)
             Call Trata_Erros(ex.Message & vbCrLf & _
                              "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, "", Nothing)
             ' Returns Aux_OBS as it stood when the error occurred, so the result may be partial or
