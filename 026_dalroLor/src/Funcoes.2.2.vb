@@ -183,7 +183,7 @@ Partial Public Module Funcoes
     ''' </summary>
     Public Function VerificarAutorizacaoRecalculoParcela(ByVal codigoFormaPagamento As String) As Boolean
 
-        If ObterMetodoRecalcularParcelas(codigoFormaPagamento) = 0 Then Return True
+        If ObterMetodoRecalcularParcelas(If(IsNumeric(codigoFormaPagamento), CInt(codigoFormaPagamento), 0)) = 0 Then Return True
 
         Return MsgBox("Parcelas serão recalculadas, confirmar?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = MsgBoxResult.Yes
 
