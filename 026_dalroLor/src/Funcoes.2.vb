@@ -45,7 +45,8 @@ Partial Public Module Funcoes
             Busca_MaxItem = newID
 
         Catch EX As Exception
-            Trata_Erros(EX.Message & vbNewLine & "Natureza Do Evento " & MethodBase.GetCurrentMethod().Name, "", Nothing)
+            ' The caller reports the error and stops, so it writes no record with key 0.
+            Throw
         End Try
     End Function
 
@@ -74,7 +75,7 @@ Partial Public Module Funcoes
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
             End With
 
-            Seek_SQL = "Select COUNT(*) As TOTAL FROM " & Tabela & " WHERE " & Filtro
+            Seek_SQL = "Select COUNT(*) As TOTAL FROM " & Tabela & If(Trim(Filtro) <> "", " WHERE " & Filtro, "")
             Abrir_RecordSet(MethodBase.GetCurrentMethod().Name, "", 0, rs, Seek_SQL)
             Seek_SQL = String.Empty
 
@@ -230,7 +231,7 @@ Partial Public Module Funcoes
                         Return $"Código {Filial} não esta cadastrado!"
                     End If
 
-                    If Busca_Count(nomeTabela, $"(CD_FILIAL = {Filial})") <= 0 Then
+                    If Busca_Count(nomeTabela, $"({nomeCampoCodigo} = {Filial})") <= 0 Then
                         Return $"Código {Filial} não esta cadastrado!"
                     End If
                 Next
@@ -239,6 +240,7 @@ Partial Public Module Funcoes
             Return ""
         Catch EX As Exception
             Trata_Erros(EX.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, "", Nothing)
+            Return "Não foi possível validar os códigos informados."
         End Try
     End Function
 
@@ -266,6 +268,7 @@ Partial Public Module Funcoes
             Return ""
         Catch EX As Exception
             Trata_Erros(EX.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, "", Nothing)
+            Return "Não foi possível validar os códigos informados."
         End Try
     End Function
 
@@ -509,7 +512,7 @@ Partial Public Module Funcoes
 
         Catch EX As Exception
             Trata_Erros(EX.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, "", Nothing)
-            Return ""
+            Return Nr_IE
         End Try
     End Function
 
