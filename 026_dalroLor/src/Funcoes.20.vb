@@ -18,10 +18,12 @@ Partial Public Module Funcoes
         Dim Array_Obs_Regra() As String
         Dim vetor_campos(0) As String
         Dim j As Long = 0
+        Dim Rst_Lancamento As ADODB.Recordset = Nothing
+        Dim Rst_Ult_Compra As ADODB.Recordset = Nothing
 
         Try
 
-            Dim Rst_Lancamento As New ADODB.Recordset
+            Rst_Lancamento = New ADODB.Recordset
             Dim strSQL As String = ""
 
             ' DoEvents lets the status text repaint before the blocking queries, and it also
@@ -249,7 +251,7 @@ Partial Public Module Funcoes
                             Ds_Obs_Regra.IndexOf("VL_CUSTO_FINAL_APONTADO") >= 0 Or _
                             Ds_Obs_Regra.IndexOf("VL_CUSTO_FINAL_MEDIO") >= 0 Then
 
-                            Dim Rst_Ult_Compra As New ADODB.Recordset
+                            Rst_Ult_Compra = New ADODB.Recordset
 
                             With Rst_Ult_Compra
                                 .ActiveConnection = ConexaoBd.CnBanco
@@ -349,13 +351,22 @@ Partial Public Module Funcoes
                         End If
 
                         ' Multi-line rules are rebuilt line by line. A single-line rule is filled
-                        ' as a whole in the Else branch, which is the only path that fills
-                        ' @AL_ICMS_ANTIGA and the @VL_REDUCAO_ placeholders explicitly.
+                        ' as a whole in the Else branch, which is the only path that fills the
+                        ' @VL_REDUCAO_ placeholders explicitly; @AL_ICMS_ANTIGA is filled
+                        ' explicitly there and on calculation lines.
                         If Array_Obs_Regra.Length > 1 Then
 
                             Ds_Obs_Regra = "" 'Para pegar a regra linha linha
 
                             For l = 0 To Array_Obs_Regra.Length - 1
+
+                                ' The order matters. The first rename also turns VL_FCP_ST
+                                ' into VL_FCP_ICMS_ST, which the next line maps back. So
+                                ' "@VL_FCP" ends as "@VL_FCP_ICMS" and "@VL_FCP_ST" stays
+                                ' "@VL_FCP_ST", and both names are columns of the item
+                                ' query.
+                                Array_Obs_Regra(l) = Replace(Array_Obs_Regra(l), "VL_FCP", "VL_FCP_ICMS")
+                                Array_Obs_Regra(l) = Replace(Array_Obs_Regra(l), "VL_FCP_ICMS_ST", "VL_FCP_ST")
 
                                 ' A "#" marks a calculation line. The marker is dropped, the
                                 ' placeholders are filled, and the line is evaluated on its own by
@@ -383,8 +394,8 @@ Partial Public Module Funcoes
                                         ' @VL_CUSTO_FINAL_APONTADO must be replaced before
                                         ' @VL_CUSTO_FINAL, which is its prefix.
                                         Ds_campos_Pesquisa = Replace(Ds_campos_Pesquisa, "@VL_CUSTO_FINAL_APONTADO", vl_custo_final_apontado)
-                                        Ds_campos_Pesquisa = Replace(Ds_campos_Pesquisa, "@VL_CUSTO_FINAL", vl_custo_final)
                                         Ds_campos_Pesquisa = Replace(Ds_campos_Pesquisa, "@VL_CUSTO_FINAL_MEDIO", vl_custo_final_medio)
+                                        Ds_campos_Pesquisa = Replace(Ds_campos_Pesquisa, "@VL_CUSTO_FINAL", vl_custo_final)
 
                                     End If
 
@@ -399,6 +410,8 @@ Partial Public Module Funcoes
                                         Ds_campos_Pesquisa = Replace(Ds_campos_Pesquisa, "@AL_FCP", al_FCP)
 
                                     End If
+
+                                    Ds_campos_Pesquisa = Replace(Ds_campos_Pesquisa, "@AL_ICMS_ANTIGA", al_ICMS_Antiga)
 
                                     ' The name list is rebuilt for every rule line from the item
                                     ' query's columns.
@@ -496,6 +509,12 @@ Partial Public Module Funcoes
                                         j += 1
                                     Next
 
+                                    If Trim(Ds_Obs_Regra) = "" Then
+                                        Ds_Obs_Regra = Array_Obs_Regra(l)
+                                    Else
+                                        Ds_Obs_Regra &= " " & Array_Obs_Regra(l)
+                                    End If
+
                                     If Array_Obs_Regra(l).IndexOf("VL_CUSTO_MEDIO") >= 0 Or _
                                         Array_Obs_Regra(l).IndexOf("AL_ICMS_DENTRO_UF") >= 0 Or _
                                         Array_Obs_Regra(l).IndexOf("NR_MARGEM_SITUACAO_TRIBUTARIA") >= 0 Or _
@@ -505,12 +524,6 @@ Partial Public Module Funcoes
                                         Array_Obs_Regra(l).IndexOf("VL_CUSTO_FINAL_APONTADO") >= 0 Or _
                                         Array_Obs_Regra(l).IndexOf("VL_CUSTO_FINAL_MEDIO") >= 0 Then
 
-                                        If Trim(Ds_Obs_Regra) = "" Then
-                                            Ds_Obs_Regra = Array_Obs_Regra(l)
-                                        Else
-                                            Ds_Obs_Regra &= " " & Array_Obs_Regra(l)
-                                        End If
-
                                         Ds_Obs_Regra = Replace(Ds_Obs_Regra, "@VL_CUSTO_MEDIO", vl_custo_medio)
                                         Ds_Obs_Regra = Replace(Ds_Obs_Regra, "@VL_ULTIMA_COMPRA", vl_ult_compra)
                                         Ds_Obs_Regra = Replace(Ds_Obs_Regra, "@VL_CUSTO_REPOSICAO", vl_custo_reposicao)
@@ -519,31 +532,17 @@ Partial Public Module Funcoes
                                         Ds_Obs_Regra = Replace(Ds_Obs_Regra, "@NR_MARGEM_SITUACAO_TRIBUTARIA", pr_decrescimo_ICMS)
 
                                         Ds_Obs_Regra = Replace(Ds_Obs_Regra, "@VL_CUSTO_FINAL_APONTADO", vl_custo_final_apontado)
-                                        Ds_Obs_Regra = Replace(Ds_Obs_Regra, "@VL_CUSTO_FINAL", vl_custo_final)
                                         Ds_Obs_Regra = Replace(Ds_Obs_Regra, "@VL_CUSTO_FINAL_MEDIO", vl_custo_final_medio)
-
-                                        ' The order matters. The first rename also turns VL_FCP_ST
-                                        ' into VL_FCP_ICMS_ST, which the next line maps back. So
-                                        ' "@VL_FCP" ends as "@VL_FCP_ICMS" and "@VL_FCP_ST" stays
-                                        ' "@VL_FCP_ST", and both names are columns of the item
-                                        ' query.
-                                        Ds_Obs_Regra = Replace(Ds_Obs_Regra, "VL_FCP", "VL_FCP_ICMS")
-                                        Ds_Obs_Regra = Replace(Ds_Obs_Regra, "VL_FCP_ICMS_ST", "VL_FCP_ST")
+                                        Ds_Obs_Regra = Replace(Ds_Obs_Regra, "@VL_CUSTO_FINAL", vl_custo_final)
 
                                     End If
 
                                     If Array_Obs_Regra(l).IndexOf("AL_FCP_ST") >= 0 Or _
                                         Array_Obs_Regra(l).IndexOf("AL_FCP") >= 0 Then
 
-                                        Ds_campos_Pesquisa = Replace(Ds_campos_Pesquisa, "@AL_FCP_ST", al_FCP_ST)
-                                        Ds_campos_Pesquisa = Replace(Ds_campos_Pesquisa, "@AL_FCP", al_FCP)
+                                        Ds_Obs_Regra = Replace(Ds_Obs_Regra, "@AL_FCP_ST", al_FCP_ST)
+                                        Ds_Obs_Regra = Replace(Ds_Obs_Regra, "@AL_FCP", al_FCP)
 
-                                    End If
-
-                                    If Trim(Ds_Obs_Regra) = "" Then
-                                        Ds_Obs_Regra = Array_Obs_Regra(l)
-                                    Else
-                                        Ds_Obs_Regra &= " " & Array_Obs_Regra(l)
                                     End If
 
                                     ' Replacements again run in SELECT column order, so longer
@@ -615,8 +614,8 @@ Partial Public Module Funcoes
                             Ds_Obs_Regra = Replace(Ds_Obs_Regra, "@NR_MARGEM_SITUACAO_TRIBUTARIA", pr_decrescimo_ICMS)
 
                             Ds_Obs_Regra = Replace(Ds_Obs_Regra, "@VL_CUSTO_FINAL_APONTADO", vl_custo_final_apontado)
-                            Ds_Obs_Regra = Replace(Ds_Obs_Regra, "@VL_CUSTO_FINAL", vl_custo_final)
                             Ds_Obs_Regra = Replace(Ds_Obs_Regra, "@VL_CUSTO_FINAL_MEDIO", vl_custo_final_medio)
+                            Ds_Obs_Regra = Replace(Ds_Obs_Regra, "@VL_CUSTO_FINAL", vl_custo_final)
 
                             ' This is filled before the field loop because AL_ICMS comes ahead of
                             ' AL_ICMS_ANTIGA in the column list, and the loop would replace the
@@ -757,6 +756,9 @@ Partial Public Module Funcoes
             ' before the observation is assembled, otherwise possibly without the final cleanup.
             Call Trata_Erros(ex.Message & vbCrLf & _
                                             "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, "", Nothing)
+
+            Fechar_Recordset(Rst_Ult_Compra)
+            Fechar_Recordset(Rst_Lancamento)
 
             Get_Regra_OBS_NF_Item = Ds_Obs_impostos_Ref
 
