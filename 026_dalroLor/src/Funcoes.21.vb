@@ -455,6 +455,8 @@ Partial Public Module Funcoes
 
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, "", Nothing)
 
+            Fechar_Recordset(Rst_Tabela)
+
             ' On error this returns whatever had been built so far, possibly partial or "", and
             ' the status bar is not reset to "Pronto.".
             Get_Regra_OBS_NF_Servico = Ds_Lista_Obs
