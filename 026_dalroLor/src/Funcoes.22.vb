@@ -57,7 +57,6 @@ Partial Public Module Funcoes
                 Procedures.GravarMD5(String.Format("CD_NOTA = {0} AND CD_ITEM = {1}", codigoLancamento, codigoItem), "TBL_NOTAS_EMITIDAS_ITENS", "")
             Case 3 'Pedido
                 CnBanco.Execute("UPDATE DBO.TBL_PEDIDOS_ITENS                    Set VL_RECEITA_PIS_COFINS = " & Replace(valorRegraReceitaPisCofins, ",", ".") & " WHERE CD_PEDIDO     = " & codigoLancamento & " And CD_ITEM = " & codigoItem)
-                Procedures.Atualiza_Registro_D4(codigoLancamento, codigoItem, "ORCAMENTO_ITEM", True, 1)
                 Exit Sub
             Case Else
                 Exit Sub
