@@ -18,6 +18,8 @@ Partial Public Module Funcoes
     ''' <returns>Retorna um valor de true ou false.</returns>
     Public Function Verifica_Permissao_Desconto_Vendedor(codigoOrigem As String, codigoFomaPagamento As String, codigoVendedor As String, origem As String) As Boolean
         Dim Ok As Boolean = True
+        Dim rsPedido_Cab As ADODB.Recordset = Nothing
+        Dim rsPedido_Item As ADODB.Recordset = Nothing
 
         Try
             ' CLng(Val(...)) keeps only the leading digits, so "12a" looks up seller 12 and "abc"
@@ -51,8 +53,8 @@ Partial Public Module Funcoes
                 Dim Sql As String = ""
 
                 Application.DoEvents()
-                Dim rsPedido_Cab As New ADODB.Recordset
-                Dim rsPedido_Item As New ADODB.Recordset
+                rsPedido_Cab = New ADODB.Recordset
+                rsPedido_Item = New ADODB.Recordset
 
                 rsPedido_Cab.ActiveConnection = ConexaoBd.CnBanco
                 ' A client-side cursor makes RecordCount report the real row count, which the
@@ -203,7 +205,7 @@ Partial Public Module Funcoes
 
                     End If
 
-                    .Close()
+                    Fechar_Recordset(rsPedido_Cab)
                     rsPedido_Cab = Nothing
                     rsPedido_Item = Nothing
                 End With
@@ -214,6 +216,9 @@ Partial Public Module Funcoes
             ' permission.
             Trata_Erros(ex.Message & vbNewLine & "Natureza Do Evento " & System.Reflection.MethodBase.GetCurrentMethod.Name, "", Nothing)
             Return False
+        Finally
+            Fechar_Recordset(rsPedido_Cab)
+            Fechar_Recordset(rsPedido_Item)
         End Try
         ' This is reached when the header and every item are within the limit, or when no check
         ' applied.
@@ -305,12 +310,14 @@ Partial Public Module Funcoes
                     .Fields("CD_USUARIOAT").Value = Codigo_Usuario
 
                     .Update()
+                    .Close()
                 End With
 
                 ' This message appears only after Update succeeds, because an exception jumps to
                 ' the Catch block first.
                 frm_Principal.st_Status.Text = "Aguarde... DANFE Gravado com Sucesso!."
                 Application.DoEvents()
+                Return True
             End If
 
         Catch ex As Exception
