@@ -27,6 +27,7 @@ Partial Public Module Funcoes
         Dim File_Tamanho_Boleto As String
         Dim File_Tamanho_CancelamentoXML As String
         Dim ConexaoArmazena_XML As String
+        Dim Fechar_Conexao_XML As Boolean = False
 
         Try
 
@@ -528,6 +529,8 @@ Partial Public Module Funcoes
                                 ' archive row.
                                 If .RecordCount <= 0 Then
 
+                                    Call Loading_Fim(False)
+
                                     MsgBox("Lançamento não Localizado para Armazenamento XML!", vbExclamation + vbOKOnly, My.Application.Info.Title)
 
                                     rsArquivo.Close()
@@ -592,6 +595,8 @@ Partial Public Module Funcoes
                         cnBanco_XML.ConnectionString = ConexaoArmazena_XML
                         cnBanco_XML.Open()
 
+                        Fechar_Conexao_XML = True
+
                         ' Clears the connection string once the connection is open.
                         ConexaoArmazena_XML = String.Empty
 
@@ -629,6 +634,8 @@ Partial Public Module Funcoes
                                 ' inside the SQL string literal.
                                 X_Sql = "SELECT * FROM DBO.TBL_ARMAZENAMENTO_ARQUIVOS " &
                                         "WHERE (NR_CHAVE_ACESSO = '" & Replace(Nr_Chave_NFE, "'", "''") & "')"
+
+                                If Nr_Origem = ORIGEM_XML.NOTAS_FATURAMENTO_LANCAMENTO Or Nr_Origem = ORIGEM_XML.OUTRAS_LANCAMENTO Then X_Sql = X_Sql & " AND (ISNULL(X_CANCELADO, 0) = 0)"
 
                                 .Open(X_Sql, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockPessimistic)
 
@@ -936,6 +943,8 @@ Partial Public Module Funcoes
 
                     End Select
 
+                    Fechar_Recordset(rsArquivoXml)
+
                 Else
 
                     ' Shows the message, then falls through to close the recordset.
@@ -962,6 +971,10 @@ Partial Public Module Funcoes
             Call Trata_Erros(ex.Message & vbNewLine &
                              "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name,
                              "", Nothing)
+
+        Finally
+
+            If Fechar_Conexao_XML AndAlso cnBanco_XML.State = 1 Then cnBanco_XML.Close()
 
         End Try
 
