@@ -64,6 +64,8 @@ Partial Public Module Funcoes
 
     Public Sub Zerar_Desconto_Cabecalho_Item(ByRef Campo_Desconto_Cabecalho As String, ByRef Campo_Desconto_Item As String, Cod_Lancamento As String, Origem As Long)
 
+        Dim Rst As ADODB.Recordset = Nothing
+
         Try
 
             If IsNumeric(Cod_Lancamento) Then
@@ -115,7 +117,7 @@ Partial Public Module Funcoes
 
                             Case 4
 
-                                SQL = "SELECT CD_ID FROM DBO.TBL_ORDEM_SERVICO_ITENS     WHERE CD_ORDEM      = " & Cod_Lancamento
+                                SQL = "SELECT CD_ID, CD_ITEM FROM DBO.TBL_ORDEM_SERVICO_ITENS WHERE CD_ORDEM = " & Cod_Lancamento
 
                             Case 5
 
@@ -133,7 +135,7 @@ Partial Public Module Funcoes
 
                         If Trim(SQL) <> "" Then
 
-                            Dim Rst As New ADODB.Recordset
+                            Rst = New ADODB.Recordset
 
                             With Rst
 
@@ -253,6 +255,7 @@ Partial Public Module Funcoes
             frm_Principal.st_Status.Text = "Pronto."
 
         Catch ex As Exception
+            Fechar_Recordset(Rst)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name(), "", Nothing)
         End Try
 
