@@ -159,6 +159,7 @@ Partial Public Module Funcoes
                                         .MoveNext()
                                     Loop
                                 End If
+                                Fechar_Recordset(rst_Orcamento_Itens)
                             End With
 
                             ' The recordset was not re-queried after the reason was nulled in the
@@ -276,6 +277,7 @@ Partial Public Module Funcoes
                                         .MoveNext()
                                     Loop
                                 End If
+                                Fechar_Recordset(rst_Requisicao_Itens)
                             End With
 
                             ' The reason comes from the last polled values, not from the row just
