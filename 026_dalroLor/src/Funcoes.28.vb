@@ -106,7 +106,7 @@ Partial Public Module Funcoes
                     ElseIf Trim(sReturn) <> "" Then
                         ' BYJG answers are read by position after splitting on commas. Index 0 is
                         ' the street, 1 the district, 2 the city, 3 the UF and 4 the city code.
-                        If sReturn.Split(",").Length > 1 Then
+                        If sReturn.Split(",").Length > 4 Then
                             sTipoPesquisa = "BYJG"
                             cepEncontrado = True
                             Exit Do
