@@ -64,12 +64,13 @@ Partial Public Module Funcoes
     ''' </summary>
     Public Function Get_Relatorio_Personalizado_Geral(ByVal Formulario As System.Windows.Forms.Form) As String
         Dim Relatorio As String = ""
+        Dim Rst_Form As Recordset = Nothing
 
         Try
             frm_Principal.st_Status.Text = "Aguarde... Verificando Relatório Personalizado Geral."
             ' DoEvents lets the status bar repaint before the query blocks the UI thread.
             System.Windows.Forms.Application.DoEvents()
-            Dim Rst_Form As New Recordset
+            Rst_Form = New Recordset
 
             'Declara as variáveis para o comando SQL
             Dim Ds_Sql As String = ""
@@ -137,6 +138,7 @@ Partial Public Module Funcoes
             Rst_Form.Close()
             Rst_Form = Nothing
         Catch ex As Exception
+            Fechar_Recordset(Rst_Form)
             Call Trata_Erros(ex.Message + vbCrLf + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod().Name, "", Nothing)
         End Try
         Return Relatorio
@@ -159,7 +161,7 @@ Partial Public Module Funcoes
                 Case 4
                     Hora = Mid(Hora, 1, 2) + ":" + Mid(Hora, 3, 2) + ":00"
                 Case 5
-                    Hora = Mid(Hora, 1, 1) + ":" + Mid(Hora, 3, 2) + ":" + Mid(Hora, 5, 1)
+                    Hora = Mid(Hora, 1, 1) + ":" + Mid(Hora, 2, 2) + ":" + Mid(Hora, 4, 2)
                 Case 6
                     Hora = Mid(Hora, 1, 2) + ":" + Mid(Hora, 3, 2) + ":" + Mid(Hora, 5, 2)
             End Select
