@@ -200,9 +200,9 @@ Partial Public Module Funcoes
                         MsgBox("PRODUTO NÃO PERMITIDO PARA TROCA!" & vbNewLine & "VERIFIQUE AS CONFIGURAÇÕES DO PRODUTO [OPÇÃO ITENS DE TROCA].", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                     End If
 
-                    .Close() : RsItemTroca = Nothing
-
                 End If
+
+                .Close() : RsItemTroca = Nothing
             End With
 
         Catch Ex As Exception
@@ -497,8 +497,9 @@ Partial Public Module Funcoes
                 _Mtp = New MaskedTextProvider("999\.999\.999\-99")
             End If
 
-            _Mtp.Set(Formata_CNPJ_CPF)
-            Formata_CNPJ_CPF = _Mtp.ToString()
+            If _Mtp.Set(Formata_CNPJ_CPF) Then
+                Formata_CNPJ_CPF = _Mtp.ToString()
+            End If
 
         Catch Ex As Exception
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Formulario.Name, Nothing)
