@@ -17,6 +17,9 @@ Partial Public Module Funcoes
         frm_Principal.st_Status.Text = "Aguarde... Validando Documento de Acordo com Lançamento Originário."
         Application.DoEvents()
 
+        Dim Rst As ADODB.Recordset = Nothing
+        Dim Rst_Aux As ADODB.Recordset = Nothing
+
         Try
 
             ' The code is normalised through CDec with the invariant culture before it is
@@ -24,11 +27,11 @@ Partial Public Module Funcoes
             ' "125". A non-numeric code throws here and lands in the Catch.
             Cod_LancamentoVenda = CDec(Cod_LancamentoVenda).ToString(Globalization.CultureInfo.InvariantCulture)
 
-            Dim Rst As ADODB.Recordset = New ADODB.RecordsetClass
+            Rst = New ADODB.RecordsetClass
             Rst.ActiveConnection = CnBanco
             Rst.CursorLocation = CursorLocationEnum.adUseClient
 
-            Dim Rst_Aux As ADODB.Recordset = New ADODB.RecordsetClass
+            Rst_Aux = New ADODB.RecordsetClass
             Rst_Aux.ActiveConnection = CnBanco
             Rst_Aux.CursorLocation = CursorLocationEnum.adUseClient
 
@@ -262,6 +265,11 @@ Partial Public Module Funcoes
 
             ' Rotina de Erro 
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Formulario.Name, Nothing)
+
+        Finally
+
+            Fechar_Recordset(Rst)
+            Fechar_Recordset(Rst_Aux)
 
         End Try
 
@@ -513,7 +521,7 @@ Partial Public Module Funcoes
                     Application.DoEvents()
 
                     ' A non-numeric product code makes CDec throw. The Catch then reports it, and
-                    ' the result stays True.
+                    ' the result is False.
                     If Busca_Count("TBL_ENTIDADES_PRODUTOS_AUTORIZADOS", "CD_MATERIAL = " & CDec(Cod_Produto).ToString(Globalization.CultureInfo.InvariantCulture) & " AND CD_ENTIDADE = " & Cod_Entidade) <= 0 Then
 
                         ' Without a control the warning is a message box. With a control it is
@@ -543,6 +551,7 @@ Partial Public Module Funcoes
 
             ' Rotina de Erro 
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Formulario.Name, Nothing)
+            Get_Produto_Autorizado = False
 
         End Try
 
