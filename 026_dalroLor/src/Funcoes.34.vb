@@ -11,11 +11,11 @@ Partial Public Module Funcoes
     Public Function Busca_Valor_Unitario(Cod_Produto As String, Vl_Venda_Cadastro As String, Ds_Operacao As String, Optional Dt_Emissao As String = Nothing) As String
 
         Dim Vl_Retorno As String = Vl_Venda_Cadastro
+        Dim Rs_Busca As New ADODB.Recordset
 
         Try
             If Not IsNumeric(Cod_Produto) Then Return Vl_Retorno
 
-            Dim Rs_Busca As New ADODB.Recordset
             Dim Ds_Sql As String = ""
             Dim Nr_Tipo_Valor_Unitario As String = ""
 
@@ -82,7 +82,7 @@ Partial Public Module Funcoes
                 Else
                     If CDbl(Nr_Tipo_Valor_Unitario) = 2 Then
                         Vl_Retorno = Busca_Valor_Ultima_Compra(Cod_Produto, Codigo_Filial)
-                    ElseIf CDbl(Nr_Tipo_Valor_Unitario) = 0 And Not IsDBNull(Dt_Emissao) Then
+                    ElseIf CDbl(Nr_Tipo_Valor_Unitario) = 0 And Dt_Emissao <> Nothing Then
                         Vl_Retorno = Get_Tabela_Preco_Filial(Cod_Produto, Vl_Venda_Cadastro, "", "", Dt_Emissao, "")
                     Else
                         Vl_Retorno = Rs_Busca!VL_VENDA.Value
@@ -94,6 +94,7 @@ Partial Public Module Funcoes
 
             Return Vl_Retorno
         Catch ex As Exception
+            Fechar_Recordset(Rs_Busca)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, "", Nothing)
             Return Vl_Retorno
         End Try
@@ -336,6 +337,7 @@ Partial Public Module Funcoes
                 Ds_Regra_Markup_Minimo = If(Not IsDBNull(Rs_Busca.Fields("DS_REGRA_MARKUP_MINIMO").Value), Rs_Busca.Fields("DS_REGRA_MARKUP_MINIMO").Value, Ds_Regra_Markup_Minimo)
             End If
 
+            Rs_Busca.Close()
             Rs_Busca = Nothing
 
         Catch ex As Exception
