@@ -179,10 +179,10 @@ Partial Public Module Funcoes
             Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, "", 0, RSS, Ds_Sql)
 
             Ds_Sql = String.Empty
-            ' Only the due-date change command column is tested. Null or non-numeric gives False.
+            ' Either command column being numeric gives True. Null or non-numeric in both gives False.
             ' With no row for the agreement, the field access throws, Trata_Erros runs and the
             ' function returns False.
-            If IsNumeric(RSS.Fields("CD_COMANDO_ALTERACAO_VENCIMENTO").Value) Then
+            If IsNumeric(RSS.Fields("CD_COMANDO_ALTERACAO_VENCIMENTO").Value) OrElse IsNumeric(RSS.Fields("CD_COMANDO_BAIXA").Value) Then
                 X_Comando_Baixa = True
             Else
                 X_Comando_Baixa = False
@@ -209,8 +209,8 @@ Partial Public Module Funcoes
                                       ByVal restMethodName As String, _
                                       ByVal codigoLancamento As String, _
                                       ByVal isFaturamento As Boolean)
+        Dim RS_Edoc As New ADODB.Recordset()
         Try
-            Dim RS_Edoc As New ADODB.Recordset()
             Dim Ds_Sql As String = String.Empty
 
 
@@ -286,7 +286,11 @@ Partial Public Module Funcoes
 
                     End If
                     ' Runs after any reply with content, whether the send succeeded or failed.
-                    Call GravarMD5($"CD_LANCAMENTO = {ValorNumericoSql(codigoLancamento)}", "TBL_NOTAS_FATURAMENTO")
+                    If isFaturamento Then
+                        Call GravarMD5($"CD_LANCAMENTO = {ValorNumericoSql(codigoLancamento)}", "TBL_NOTAS_FATURAMENTO")
+                    Else
+                        Call GravarMD5($"CD_NOTA = {ValorNumericoSql(codigoLancamento)}", "TBL_NOTAS_EMITIDAS")
+                    End If
                 End If
             Else
                 MsgBox("Verifique se estão configuradas a URL e Chave de acesso ao Zen:   " & vbCr &
@@ -300,6 +304,8 @@ Partial Public Module Funcoes
         Catch ex As Exception
             Call Trata_Erros(ex.Message() & vbNewLine &
                         "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name)
+        Finally
+            Fechar_Recordset(RS_Edoc)
         End Try
 
     End Function
@@ -366,6 +372,7 @@ Partial Public Module Funcoes
 
             collectionSearch = New System.Security.Cryptography.X509Certificates.X509Certificate2Collection
             collection = store.Certificates
+            store.Close()
 
             collectionFiltered = New System.Security.Cryptography.X509Certificates.X509Certificate2Collection
             ' Only certificates valid right now are offered. Expired ones in CurrentUser\MY never
@@ -429,7 +436,7 @@ Partial Public Module Funcoes
         Dim cdNota As Integer = retornarValorConsulta(Of Integer)($"SELECT CD_NOTA FROM TBL_NOTAS_EMITIDAS WHERE CD_PEDIDO = {codPedido}", 0)
         If cdNota > 0 Then
             Dim nota As Integer = retornarValorConsulta(Of Integer)($"SELECT NR_DOCUMENTO FROM TBL_NOTAS_EMITIDAS WHERE CD_NOTA = {cdNota}", 0)
-            Dim dataEmissao As Date = retornarValorConsulta(Of Date)($"SELECT DT_EMISSAO FROM TBL_NOTAS_EMITIDAS WHERE CD_PEDIDO = {codPedido}")
+            Dim dataEmissao As Date = retornarValorConsulta(Of Date)($"SELECT DT_EMISSAO FROM TBL_NOTAS_EMITIDAS WHERE CD_NOTA = {cdNota}")
             ' The date is concatenated in the current culture's format.
             Return "Pedido Vinculado a Nota Fiscal : " & nota & " Emitida em: " & dataEmissao
         Else : Return ""
