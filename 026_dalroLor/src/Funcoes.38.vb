@@ -170,7 +170,7 @@ Partial Public Module Funcoes
 
         If (tabelaFormaPagamento.vlAdicionalParcelas > 0) Then
 
-            valorTotalPesquisa += ((AjustarValorAdicional(valorTotalPesquisa, codigoOrcamento, tabelaFormaPagamento) - valorTotalPesquisa) * quantidadeParcelas)
+            valorTotalPesquisa = AjustarValorAdicional(valorTotalPesquisa, codigoOrcamento, tabelaFormaPagamento) + (Math.Round(tabelaFormaPagamento.vlAdicionalParcelas, 2) * (quantidadeParcelas - 1))
 
         Else
 
