@@ -118,7 +118,8 @@ Partial Public Module Funcoes
         'TXTPRDESCONTO
         Dim txtPercentualDesconto = controles.Where(Function(controle) controle.Name.Replace("_", "").ToUpper = "TXTPRDESCONTO").FirstOrDefault
         If Not IsNothing(txtPercentualDesconto) Then
-            If txtPercentualDesconto.Text = txtPercentualDesconto.Text = configuracaoPedidos.percentualSugeridoDesconto Then
+            If String.IsNullOrEmpty(txtPercentualDesconto.Text) AndAlso IsNumeric(configuracaoPedidos.percentualSugeridoDesconto) Then
+                txtPercentualDesconto.Text = configuracaoPedidos.percentualSugeridoDesconto
                 Provider_Erro(frm_Principal.ErrorProvider, txtPercentualDesconto, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
             End If
         End If
