@@ -132,8 +132,8 @@ Partial Public Module Funcoes
         sql.AppendLine($"WHERE TBL_NOTAS_EMITIDAS_ITENS.CD_NOTA = {codigoLancameno}")
         sql.AppendLine("GROUP BY TBL_CME.X_SENAR, TBL_NOTAS_EMITIDAS_ITENS.AL_SENAR,")
         sql.AppendLine("         TBL_CME.X_FUNRURAL, TBL_NOTAS_EMITIDAS_ITENS.AL_FUNRURAL")
-        ' TOP 1 keeps a single group. X_SENAR sorts ascending, and only X_FUNRURAL is DESC.
-        sql.AppendLine("ORDER BY TBL_CME.X_SENAR, TBL_CME.X_FUNRURAL DESC")
+        ' TOP 1 keeps a single group. X_SENAR and X_FUNRURAL both sort DESC.
+        sql.AppendLine("ORDER BY TBL_CME.X_SENAR DESC, TBL_CME.X_FUNRURAL DESC")
 
         Return sql.ToString
     End Function
