@@ -52,7 +52,7 @@ Partial Public Module Funcoes
             'DANFE_MENSAGENS_PADRAO
             CnBanco.Execute("INSERT INTO DBO.TMP_NFE_DANFE_MENSAGENS_PADRAO(CD_USUARIO, CD_LANCAMENTO, DS_MENSAGEM) SELECT 				                    " & Codigo_Usuario & ", CD_NOTA,       DS_MENSAGEM FROM DBO.TBL_NOTAS_EMITIDAS_MENSAGENS WHERE (CD_NOTA = " & codigoLancamento & ")")
         Catch ex As Exception
-            MsgBox("Ocorreu uma falha ao gerar os dados da danfe.", vbInformation, "Atenção")
+            Throw
         End Try
     End Sub
 
