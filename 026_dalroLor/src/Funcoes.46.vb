@@ -17,6 +17,7 @@ Partial Public Module Funcoes
 
     Public Sub GeraParcelaPedido(codigoLancamento As Long, formulario As String, codigo As String)
         Dim Sql As String = ""
+        Dim Rst As Recordset = Nothing
 
         Try
             ' Instalments are copied only when the current branch's NR_FORMA_FATURAMENTO_ORCAMENTO
@@ -24,7 +25,7 @@ Partial Public Module Funcoes
             If CLng(Busca_Campo_Tabela(MethodBase.GetCurrentMethod().Name, formulario, "NR_FORMA_FATURAMENTO_ORCAMENTO", "TBL_EMPRESAS_FILIAIS", "CD_FILIAL = " & Codigo_Filial & " AND CD_EMPRESA = " & Codigo_Empresa, "", "")) = 0 Then
                 ' A non-numeric quote code does nothing and shows no message.
                 If IsNumeric(codigo) Then
-                    Dim Rst As Recordset = New ADODB.Recordset
+                    Rst = New ADODB.Recordset
 
                     ' DoEvents lets the status text paint before the copy starts.
                     frm_Principal.st_Status.Text = "Aguarde... Gerando Parcelas."
@@ -60,6 +61,7 @@ Partial Public Module Funcoes
                 End If
             End If
         Catch ex As Exception
+            Fechar_Recordset(Rst)
             Call Trata_Erros(ex.Message + vbCrLf + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod().Name, formulario, Nothing)
         End Try
     End Sub
