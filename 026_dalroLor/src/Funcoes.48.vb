@@ -265,16 +265,16 @@ Partial Module Funcoes
             ElseIf (xml.Contains("NumeroNFe")) Then
                 Dim NumeroNota = xml.Remove(0, xml.IndexOf("<NumeroNFe>"))
                 Return NumeroNota.Remove(NumeroNota.IndexOf("</NumeroNFe>")).Replace("<NumeroNFe>", "")
-            ElseIf (xml.Contains("nfse:Numero")) Then
+            ElseIf (xml.Contains("<nfse:Numero>")) Then
                 Dim NumeroNfse = xml.Remove(0, xml.IndexOf("<nfse:Numero>"))
                 Return NumeroNfse.Remove(NumeroNfse.IndexOf("</nfse:Numero>")).Replace("<nfse:Numero>", "")
-            ElseIf (xml.Contains("COD")) Then
+            ElseIf (xml.Contains("<COD>")) Then
                 Dim NumeroNfse = xml.Remove(0, xml.IndexOf("<COD>"))
                 Return NumeroNfse.Remove(NumeroNfse.IndexOf("</COD>")).Replace("<COD>", "")
             ElseIf (xml.Contains("<ns2:Numero>")) Then
                 Dim NumeroNfse = xml.Remove(0, xml.IndexOf("<ns2:Numero>"))
                 Return NumeroNfse.Remove(NumeroNfse.IndexOf("</ns2:Numero>")).Replace("<ns2:Numero>", "")
-            ElseIf (xml.Contains("identificacao")) Then
+            ElseIf (xml.Contains("<identificacao>")) Then
                 Dim NumeroNfse = xml.Remove(0, xml.IndexOf("<identificacao>"))
                 Return NumeroNfse.Remove(NumeroNfse.IndexOf("</identificacao>")).Replace("<identificacao>", "")
             ElseIf (xml.Contains("m:iNota")) Then
