@@ -117,8 +117,8 @@ Partial Public Module Funcoes
     End Function
 
     Public Sub GravarXML(ByVal codigoLancamento As Long, ByVal xml As String)
+        Dim rsAdoGravar As New ADODB.Recordset()
         Try
-            Dim rsAdoGravar As New ADODB.Recordset()
 
             rsAdoGravar.ActiveConnection = ConexaoBd.CnBanco
             rsAdoGravar.CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -132,6 +132,11 @@ Partial Public Module Funcoes
             rsAdoGravar.Close()
         Catch ex As Exception
             Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name)
+        Finally
+            If rsAdoGravar.State <> ADODB.ObjectStateEnum.adStateClosed Then
+                If rsAdoGravar.EditMode <> ADODB.EditModeEnum.adEditNone Then rsAdoGravar.CancelUpdate()
+                rsAdoGravar.Close()
+            End If
         End Try
 
     End Sub
