@@ -269,7 +269,7 @@ Partial Module Funcoes
                                     End If
                                     .MoveNext()
                                 Loop
-                                If IsNumeric(Variaveis.Lista_Pendencias_Financeiras(0).Entidade) = False Then
+                                If Variaveis.Lista_Pendencias_Financeiras.Count > 0 AndAlso IsNumeric(Variaveis.Lista_Pendencias_Financeiras(0).Entidade) = False Then
                                     Variaveis.Lista_Pendencias_Financeiras(0).Campo = Ds_Campo
                                     Variaveis.Lista_Pendencias_Financeiras(0).Dias_Liberar_Credito = Ds_Dias_Liberar_Venda
                                     Variaveis.Lista_Pendencias_Financeiras(0).Tabela = Ds_Tabela
@@ -297,11 +297,12 @@ Partial Module Funcoes
                 End If
 
             End If
+            Fechar_Recordset(Rst_Pendencias)
             Variaveis.Lista_Pendencias_Financeiras = Nothing
             Return v_Supera_Limite_Credito
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, "", Nothing)
-
+            Return True
         End Try
     End Function
 
