@@ -108,9 +108,9 @@ Partial Public Module Funcoes
 
                     If .RecordCount > 0 Then
 
-                        ' Negative values are returned as "0". A null value makes CDbl throw, so
-                        ' the Catch reports it and returns "0".
-                        If CDbl(.Fields("VL_VENDA").Value) > 0 Then
+                        ' Negative values are returned as "0". A null value is also returned as
+                        ' "0".
+                        If Not IsDBNull(.Fields("VL_VENDA").Value) AndAlso CDbl(.Fields("VL_VENDA").Value) > 0 Then
 
                             Valor_Retorno = CStr(.Fields("VL_VENDA").Value)
 
