@@ -29,6 +29,8 @@ Partial Public Module Funcoes
     ''' </summary>
     Public Function Verifica_Valor_Minimo(ByVal Cd_Material As Long, ByVal Vl_Venda As String, ByVal Cod_Tabela_Preco As String, ByVal Cod_Carteira As String, ByVal Cod_FrPagto As String, ByVal X_Produto_Condicao_Especial As Boolean, ByVal Vl_Unitario_Condicao_Especial As String, Optional ByVal mostrarMensagens As Boolean = True) As Boolean
 
+        Dim tb_Produto As New ADODB.Recordset
+
         Try
 
             ' Non-numeric input becomes "0". An empty price therefore fails any positive minimum,
@@ -44,7 +46,6 @@ Partial Public Module Funcoes
             ' Lets the status text repaint before the queries run.
             Application.DoEvents()
 
-            Dim tb_Produto As New ADODB.Recordset
             Dim SQL As String = String.Empty
             Dim mValorMinimo As Double = 0.0
 
@@ -140,15 +141,18 @@ Partial Public Module Funcoes
             ' Any error counts as a failed check, so the price is not accepted.
             Return False
 
+        Finally
+            Fechar_Recordset(tb_Produto)
         End Try
 
     End Function
 
     Public Function verificaValorMinimoVendaPedido(codigoPedido As Integer, codigoCarteira As Integer, codigoFormaPagamento As Integer, frameChamou As String) As Boolean
 
+        Dim tbProdutos As New ADODB.Recordset
+
         Try
 
-            Dim tbProdutos As New ADODB.Recordset
             Dim CmdSQL As String
 
             tbProdutos.ActiveConnection = CnBanco
@@ -165,15 +169,18 @@ Partial Public Module Funcoes
 
         Catch ex As Exception
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, frameChamou, Nothing)
+        Finally
+            Fechar_Recordset(tbProdutos)
         End Try
 
     End Function
 
     Public Function verificaValorMinimoVendaOrcamento(codigoOrcamento As Integer, codigoCarteira As Integer, codigoFormaPagamento As Integer, frameChamou As String) As Boolean
 
+        Dim tbProdutos As New ADODB.Recordset
+
         Try
 
-            Dim tbProdutos As New ADODB.Recordset
             Dim CmdSQL As String
 
             tbProdutos.ActiveConnection = CnBanco
@@ -188,15 +195,18 @@ Partial Public Module Funcoes
 
         Catch ex As Exception
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, frameChamou, Nothing)
+        Finally
+            Fechar_Recordset(tbProdutos)
         End Try
 
     End Function
 
     Public Function verificaValorMinimoVendaOrdemServico(codigoOrdemServico As Integer, codigoCarteira As Integer, codigoFormaPagamento As Integer, frameChamou As String) As Boolean
 
+        Dim tbProdutos As New ADODB.Recordset
+
         Try
 
-            Dim tbProdutos As New ADODB.Recordset
             Dim CmdSQL As String
 
             tbProdutos.ActiveConnection = CnBanco
@@ -211,6 +221,8 @@ Partial Public Module Funcoes
 
         Catch ex As Exception
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, frameChamou, Nothing)
+        Finally
+            Fechar_Recordset(tbProdutos)
         End Try
 
     End Function
