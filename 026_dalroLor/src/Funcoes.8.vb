@@ -11,6 +11,7 @@ Partial Public Module Funcoes
     ''' appended to txt_DescCampo and rows go to TMP_VALIDACAO_ESTOQUE under Codigo_Usuario.
     ''' </summary>
     Public Function Verifica_Estoque_Material(Cd_CME As Long, Cd_Material As Long, Cd_Filial As Long, Nr_Quantidade As String, Cod_Lote As String, Cod_Almoxarifado As String, X_Exibir_MSG As Boolean, Optional validaDiferenca As Boolean = False, Optional codigoPedido As Integer = 0, Optional atualizarLotes As Boolean = False) As Boolean
+        Dim Rst_Pesq As ADODB.Recordset = Nothing
         Try
             ' A non-numeric lot becomes "0", so the CInt calls below cannot throw and the lot
             ' check is skipped.
@@ -48,7 +49,6 @@ Partial Public Module Funcoes
             End If
 
             'Variaveis do Procedimento
-            Dim Rst_Pesq As ADODB.Recordset
             Dim x_Strsql As String
             Dim Retorno_Validacao As Boolean = True
 
@@ -113,9 +113,9 @@ Partial Public Module Funcoes
                         Dim vSumPedidosAberto As String
 
                         ' Sums the quantity on open order items (not finalised, not lost, not
-                        ' quotations) for this material and lot. This sum filters by the session's
-                        ' Codigo_Filial, whereas the stock query uses the Cd_Filial argument.
-                        vSumPedidosAberto = Sum_Campo_Tabela("NR_QUANTIDADE", "SEL_PEDIDOS_ITENS", "CD_MATERIAL = " & Cd_Material & " AND X_FINALIZACAO = 0 AND X_PERDIDO = 0 AND X_ORCAMENTO = 0 AND CD_EMPRESA = " & Codigo_Empresa & " AND CD_FILIAL = " & Codigo_Filial & " AND CD_LOTE = " & Cod_Lote & clausulaCodigoPedidoAtual)
+                        ' quotations) for this material and lot. Like the stock query, this sum
+                        ' filters by the Cd_Filial argument.
+                        vSumPedidosAberto = Sum_Campo_Tabela("NR_QUANTIDADE", "SEL_PEDIDOS_ITENS", "CD_MATERIAL = " & Cd_Material & " AND X_FINALIZACAO = 0 AND X_PERDIDO = 0 AND X_ORCAMENTO = 0 AND CD_EMPRESA = " & Codigo_Empresa & " AND CD_FILIAL = " & Cd_Filial & " AND CD_LOTE = " & Cod_Lote & clausulaCodigoPedidoAtual)
                         'Analisar o Retorno do Recordset
                         If Rst_Pesq.RecordCount > 0 Then
 
@@ -184,7 +184,7 @@ Partial Public Module Funcoes
                                 Else
                                     txt_DescCampo = txt_DescCampo & "PRODUTO: " & Rst_Pesq.Fields("CD_MATERIAL").Value & " - " & Rst_Pesq.Fields("DS_MATERIAL").Value & vbNewLine _
                                                     & "Estoque Disponível: " & Rst_Pesq.Fields("NR_ESTOQUE_DISPONIVEL").Value & "     Quantidade Solicitada: " & Nr_Quantidade & vbNewLine _
-                                                    & "Quantidade Outros Pedidos: " & vSumPedidosAberto & "     Diferença: " & Calculo
+                                                    & "Quantidade Outros Pedidos: " & vSumPedidosAberto & "     Diferença: " & Calculo & vbNewLine
 
                                     frm_Principal.st_Status.Text = "Aguarde... Gravando Dados Validação Estoque."
                                     Application.DoEvents()
@@ -302,17 +302,16 @@ Partial Public Module Funcoes
                                        & vbNewLine & "PRODUTO: " & Rst_Pesq.Fields("CD_MATERIAL").Value & " - " & Rst_Pesq.Fields("DS_MATERIAL").Value & vbNewLine _
                                        & "ALMOXARIFADO: " & Rst_Pesq.Fields("CD_ALMOXARIFADO").Value & " - " & Rst_Pesq.Fields("DS_ALMOXARIFADO").Value, MsgBoxStyle.Exclamation, My.Application.Info.Title)
                                 Else
-                                    ' Unlike the lot and total branches, this branch deletes every
-                                    ' TMP_VALIDACAO_ESTOQUE row of the user before inserting. Rows
-                                    ' stored earlier are lost, including one written by the lot
-                                    ' check in this same call. txt_DescCampo keeps its accumulated
+                                    ' Unlike the lot and total branches, this branch deletes the
+                                    ' user's TMP_VALIDACAO_ESTOQUE rows for this material and
+                                    ' warehouse before inserting. txt_DescCampo keeps its accumulated
                                     ' text.
                                     txt_DescCampo = txt_DescCampo & "PRODUTO: " & Rst_Pesq.Fields("CD_MATERIAL").Value & " - " & Rst_Pesq.Fields("DS_MATERIAL").Value & vbNewLine _
                                        & "ALMOXARIFADO: " & Rst_Pesq.Fields("CD_ALMOXARIFADO").Value & " - " & Rst_Pesq.Fields("DS_ALMOXARIFADO").Value & vbNewLine _
                                        & "Estoque Disponível: " & Rst_Pesq.Fields("NR_ESTOQUE_DISPONIVEL").Value & "     Quantidade Solicitada: " & Nr_Quantidade & vbNewLine
 
                                     'Deletamnos Caso exista item na temporaria referente a este erro, para não duplicar as informações.
-                                    ConexaoBd.CnBanco.Execute("DELETE FROM DBO.TMP_VALIDACAO_ESTOQUE WHERE CD_USUARIO = " & Codigo_Usuario)
+                                    ConexaoBd.CnBanco.Execute("DELETE FROM DBO.TMP_VALIDACAO_ESTOQUE WHERE CD_USUARIO = " & Codigo_Usuario & " AND CD_MATERIAL = " & Cd_Material & " AND CD_ALMOXARIFADO = " & Cod_Almoxarifado)
 
                                     frm_Principal.st_Status.Text = "Aguarde... Gravando Dados Validação Estoque."
                                     Application.DoEvents()
@@ -563,7 +562,7 @@ Partial Public Module Funcoes
 
                 End If
 
-                ' Rst_Pesq is only created inside this block, so closing it must stay here.
+                ' Rst_Pesq is only created inside this block, so the normal path closes it here.
                 If Rst_Pesq.State = 1 Then Rst_Pesq.Close()
                 Rst_Pesq = Nothing
 
@@ -578,12 +577,15 @@ Partial Public Module Funcoes
         Catch ex2 As Mivorio.Empresarial.Entities.Excecoes.EstoqueExcessao
             ' This is shown even when X_Exibir_MSG is False. This handler writes nothing to
             ' TMP_VALIDACAO_ESTOQUE.
+            frm_Principal.st_Status.Text = "Pronto."
             MsgBox(ex2.Message, MsgBoxStyle.Exclamation, My.Application.Info.Title)
             Return False
         Catch ex As Exception
             ' Any other error, such as a non-numeric Nr_Quantidade or a failed query, is reported
             ' here and then falls through to return False.
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, "", Nothing)
+        Finally
+            Fechar_Recordset(Rst_Pesq)
         End Try
         Return False
     End Function
