@@ -71,6 +71,7 @@ Partial Public Module Funcoes
     ''' </summary>
     Public Function Get_Tabela_Preco_Cabecalho_Lcto(ByVal Cd_Material As String, ByVal Vl_Unitario_Cadastro As String, ByRef Cod_Tabela As String, ByVal Cod_Forma_Pagamento As String, ByVal Dt_Emissao As String, _
     Optional Cd_Moeda As String = "", Optional Cd_Carteira As String = "", Optional Cd_cliente As String = "") As String
+        Dim rs As New ADODB.Recordset
         Try
 
             If Not IsNumeric(Cd_Material) Then
@@ -81,7 +82,6 @@ Partial Public Module Funcoes
                 Return "0,00"
             End If
 
-            Dim rs As New ADODB.Recordset
             Dim Sql = ""
             ' This default stands whenever no row matches, or when the matching row has a price of
             ' zero or less. A row like that does not move the search on to the next, looser level.
@@ -102,6 +102,7 @@ Partial Public Module Funcoes
                     If .RecordCount > 0 AndAlso Not IsDBNull(.Fields("CD_MOEDA").Value) Then
                         Cd_Moeda = .Fields("CD_MOEDA").Value
                     End If
+                    .Close()
                 End With
             End If
 
@@ -116,13 +117,13 @@ Partial Public Module Funcoes
                         If .State = 1 Then
                             .Close()
                         End If
-                        ' Literal_Numerico_Sql throws on a non-numeric value. So an empty wallet
-                        ' or a non-numeric table code ends in the Catch, which returns the
-                        ' registered price.
+                        ' Literal_Numerico_Sql throws on a non-numeric value. So a non-numeric
+                        ' table code ends in the Catch, which returns the registered price. A
+                        ' level that needs a wallet matches nothing when no wallet is given.
                         Sql = "SELECT CD_MOEDA, CD_TABELA_PRECO, VL_UNITARIO " & _
                               "FROM DBO.SEL_TABELA_PRECOS_ITENS " & _
                               "WHERE (CD_TABELA_PRECO = " & Literal_Numerico_Sql(Cod_Tabela) & ") AND (CD_FILIAL = " & Codigo_Filial & ") AND (CD_EMPRESA = " & Codigo_Empresa & ") AND (CD_MATERIAL = " & Cd_Material & ") AND " & _
-                              "(CD_FORMA_PAGAMENTO = " & Literal_Numerico_Sql(Cod_Forma_Pagamento) & ") AND (CD_CARTEIRA  = " & Literal_Numerico_Sql(Cd_Carteira) & ")"
+                              "(CD_FORMA_PAGAMENTO = " & Literal_Numerico_Sql(Cod_Forma_Pagamento) & ") AND " & If(IsNumeric(Cd_Carteira), "(CD_CARTEIRA  = " & Literal_Numerico_Sql(Cd_Carteira) & ")", "(1 = 0)")
                         Call Abrir_RecordSet(MethodBase.GetCurrentMethod().Name, "", 0, rs, Sql)
                         Sql = String.Empty
                         If .RecordCount > 0 Then
@@ -160,7 +161,7 @@ Partial Public Module Funcoes
                                 Sql = "SELECT CD_MOEDA, CD_TABELA_PRECO, VL_UNITARIO " & _
                                      "FROM DBO.SEL_TABELA_PRECOS_ITENS " & _
                                      "WHERE (CD_TABELA_PRECO = " & Literal_Numerico_Sql(Cod_Tabela) & ")  AND (CD_FILIAL = " & Codigo_Filial & ") AND (CD_EMPRESA = " & Codigo_Empresa & ") AND (CD_MATERIAL = " & Cd_Material & ") AND " & _
-                                     "(CD_FORMA_PAGAMENTO IS NULL ) AND (CD_CARTEIRA = " & Literal_Numerico_Sql(Cd_Carteira) & ") "
+                                     "(CD_FORMA_PAGAMENTO IS NULL ) AND " & If(IsNumeric(Cd_Carteira), "(CD_CARTEIRA = " & Literal_Numerico_Sql(Cd_Carteira) & ") ", "(1 = 0) ")
                                 Call Abrir_RecordSet(MethodBase.GetCurrentMethod().Name, "", 0, rs, Sql)
                                 Sql = String.Empty
                                 If .RecordCount > 0 Then
@@ -217,9 +218,8 @@ Partial Public Module Funcoes
                     End If
                 Else
                     ' With a currency, the same four levels are tried, restricted to that
-                    ' currency. Cod_Forma_Pagamento must be numeric here even for the levels that
-                    ' ignore it. Otherwise the first query throws and the Catch returns the
-                    ' registered price. This branch never updates Cod_Tabela.
+                    ' currency. A level that needs a payment form or a wallet matches nothing
+                    ' when that value is not numeric. This branch never updates Cod_Tabela.
                     If .State = 1 Then
                         .Close()
                     End If
@@ -228,7 +228,7 @@ Partial Public Module Funcoes
                           "FROM DBO.SEL_TABELA_PRECOS_ITENS " & _
                           "WHERE (CD_FILIAL = " & Codigo_Filial & ") AND (CD_EMPRESA = " & Codigo_Empresa & ") " & _
                           " AND (CD_TABELA_PRECO = " & Literal_Numerico_Sql(Cod_Tabela) & ") AND (CD_MATERIAL = " & Cd_Material & ") AND (CD_MOEDA = " & Cd_Moeda & ") " & _
-                          " AND (CD_FORMA_PAGAMENTO = " & Literal_Numerico_Sql(Cod_Forma_Pagamento) & ") AND (CD_CARTEIRA = " & Literal_Numerico_Sql(Cd_Carteira) & ")"
+                          " AND " & If(IsNumeric(Cod_Forma_Pagamento) AndAlso IsNumeric(Cd_Carteira), "(CD_FORMA_PAGAMENTO = " & Literal_Numerico_Sql(Cod_Forma_Pagamento) & ") AND (CD_CARTEIRA = " & Literal_Numerico_Sql(Cd_Carteira) & ")", "(1 = 0)")
                     Call Abrir_RecordSet(MethodBase.GetCurrentMethod().Name, "", 0, rs, Sql)
                     Sql = String.Empty
                     If .RecordCount > 0 Then
@@ -245,7 +245,7 @@ Partial Public Module Funcoes
                               "FROM DBO.SEL_TABELA_PRECOS_ITENS " & _
                               "WHERE (CD_FILIAL = " & Codigo_Filial & ") AND (CD_EMPRESA = " & Codigo_Empresa & ") " & _
                               " AND (CD_TABELA_PRECO = " & Literal_Numerico_Sql(Cod_Tabela) & ") AND (CD_MATERIAL = " & Cd_Material & ") AND (CD_MOEDA = " & Cd_Moeda & ") " & _
-                              " AND (CD_FORMA_PAGAMENTO = " & Literal_Numerico_Sql(Cod_Forma_Pagamento) & ") AND (CD_CARTEIRA IS NULL)"
+                              " AND " & If(IsNumeric(Cod_Forma_Pagamento), "(CD_FORMA_PAGAMENTO = " & Literal_Numerico_Sql(Cod_Forma_Pagamento) & ")", "(1 = 0)") & " AND (CD_CARTEIRA IS NULL)"
                         Call Abrir_RecordSet(MethodBase.GetCurrentMethod().Name, "", 0, rs, Sql)
                         Sql = String.Empty
                         If .RecordCount > 0 Then
@@ -261,7 +261,7 @@ Partial Public Module Funcoes
                                   "FROM DBO.SEL_TABELA_PRECOS_ITENS " & _
                                   "WHERE (CD_FILIAL = " & Codigo_Filial & ") AND (CD_EMPRESA = " & Codigo_Empresa & ") " & _
                                   " AND (CD_TABELA_PRECO = " & Literal_Numerico_Sql(Cod_Tabela) & ") AND (CD_MATERIAL = " & Cd_Material & ") AND (CD_MOEDA = " & Cd_Moeda & ") " & _
-                                  " AND (CD_CARTEIRA = " & Literal_Numerico_Sql(Cd_Carteira) & ") AND (CD_FORMA_PAGAMENTO IS NULL)"
+                                  " AND " & If(IsNumeric(Cd_Carteira), "(CD_CARTEIRA = " & Literal_Numerico_Sql(Cd_Carteira) & ")", "(1 = 0)") & " AND (CD_FORMA_PAGAMENTO IS NULL)"
                             Call Abrir_RecordSet(MethodBase.GetCurrentMethod().Name, "", 0, rs, Sql)
                             Sql = String.Empty
                             If .RecordCount > 0 Then
@@ -300,6 +300,7 @@ Partial Public Module Funcoes
         Catch ex As Exception
             ' Errors are reported and the registered price is returned, even if a table price had
             ' already been assigned.
+            Fechar_Recordset(rs)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, "", Nothing)
             Return Vl_Unitario_Cadastro
         End Try
@@ -307,8 +308,8 @@ Partial Public Module Funcoes
 
     ''' <summary>
     ''' Returns a List(Of Decimal) typed as Object, with zero, one or two entries. It reads only the
-    ''' first row, with no ordering, and has no error handling, so exceptions reach the caller. It
-    ''' filters by branch but not by company.
+    ''' first row, preferring rows with a payment form and then with a wallet, and has no error
+    ''' handling, so exceptions reach the caller. It filters by branch but not by company.
     ''' </summary>
     Public Function retornaCotacaoTabelaPreco(cdTabela As Integer, cdMaterial As Integer, cdFormaPagamento As Integer, cdCarteira As String, cdMoeda As Integer)
         Dim sql As New StringBuilder()
@@ -336,6 +337,7 @@ Partial Public Module Funcoes
         Else
             sql.Append("AND TBL_TABELA_PRECOS_ITENS.CD_MOEDA IS NULL ")
         End If
+        sql.Append("ORDER BY CASE WHEN ISNULL(TBL_TABELA_PRECOS_ITENS.CD_FORMA_PAGAMENTO, 0) = 0 THEN 1 ELSE 0 END, CASE WHEN ISNULL(TBL_TABELA_PRECOS_ITENS.CD_CARTEIRA, 0) = 0 THEN 1 ELSE 0 END ")
 
         Dim rs1 As New ADODB.Recordset
         With rs1
