@@ -523,6 +523,7 @@ Partial Public Module Funcoes
         If rstDadosCidade.RecordCount > 0 Then
             Return rstDadosCidade
         Else
+            rstDadosCidade.Close()
             Return Nothing
         End If
     End Function
