@@ -19,8 +19,9 @@ Public Class FuncoesGenericasEnderecoEntrega
         ' The query is limited to this customer's delivery addresses.
         Parametros.sqlPesquisa = String.Format("SELECT CD_ID, CD_ITEM, DS_ENDERECO_ENTREGA FROM TBL_ENTIDADES_ENDERECO_ENTREGA WHERE CD_ENTIDADE = {0}", codigoCliente)
 
-        Dim Pesquisa As New frmPesquisaPadraoPraticagem(Parametros, 0)
-        Pesquisa.ShowDialog()
+        Using Pesquisa As New frmPesquisaPadraoPraticagem(Parametros, 0)
+            Pesquisa.ShowDialog()
+        End Using
 
         ' Codigo_Pesquisado is read only after the modal search closes, and the description is
         ' then looked up again for that item of this customer.
