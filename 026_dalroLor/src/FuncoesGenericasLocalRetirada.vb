@@ -38,9 +38,10 @@ Public Class FuncoesGenericasLocalRetirada
     Public Function ValidarEnderecoEntrega(ByRef textBoxLocalRetirada As TextBox, ByRef labelLocalRetirada As Label, ByVal codigoFilial As Integer) As String
 
         ' An empty box or a code of 0 or less clears the description and the error mark.
-        If textBoxLocalRetirada.Text <> "" AndAlso Integer.Parse(textBoxLocalRetirada.Text) > 0 Then
+        Dim codigo As Integer
+        If textBoxLocalRetirada.Text <> "" AndAlso (Not Integer.TryParse(textBoxLocalRetirada.Text, codigo) OrElse codigo > 0) Then
 
-            labelLocalRetirada.Text = ObterDescricaoLocalRetirada(CLng(textBoxLocalRetirada.Text), codigoFilial)
+            labelLocalRetirada.Text = If(codigo > 0, ObterDescricaoLocalRetirada(codigo, codigoFilial), "")
 
             If labelLocalRetirada.Text = "" Then
                 textBoxLocalRetirada.Text = ""
