@@ -174,7 +174,7 @@ Public Class GeradorArquivosRelatorio
             With Relatorio.DataDefinition
                 ' The values are wrapped in single quotes so Crystal reads them as string
                 ' literals.
-                .FormulaFields("Nome_Empresa").Text = "'" & frm_Principal.st_Empresa.Text & "'"
+                .FormulaFields("Nome_Empresa").Text = "'" & frm_Principal.st_Empresa.Text.Replace("'", "''") & "'"
                 .FormulaFields("Titulo_Relatorio").Text = "'" & tituloRelatorio & "'"
             End With
 
