@@ -384,7 +384,7 @@ Public Class GerenciadorNumeroSerie
         strSQL.Append("               ON NOTAS_FATURADA.CD_NOTA = NOTAS_FATURADA_ITENS.CD_NOTA ")
         ' Grouping keeps the returned and original quantities once per original item while the
         ' earlier return quantities are summed.
-        strSQL.Append("            GROUP BY NOTAS_FATURADA_ITENS.CD_ID_ITEM_DEVOLUCAO, ")
+        strSQL.Append("            GROUP BY NOTAS_NUMEROS_SERIE.CODIGO_ITEM_LANCAMENTO_ORIGINAL, ")
         strSQL.Append("                  NOTAS_NUMEROS_SERIE.QUANTIDADE_DEVOLVIDA, ")
         strSQL.Append("                  NOTAS_NUMEROS_SERIE.QUANTIDADE_LANCAMENTO_ORIGINAL ")
         strSQL.Append("       ) AS NOTAS_NUMEROS_SERIE_QUANTIDADES ")
