@@ -69,7 +69,7 @@ Public NotInheritable Class SaveDataGridView
                                 ' DataGridView shifts the other columns whenever a DisplayIndex is
                                 ' set, so the final order depends on applying the saved columns in
                                 ' list order.
-                                pos(0).DisplayIndex = Col(0).DisplayIndex
+                                pos(0).DisplayIndex = Math.Min(Col(0).DisplayIndex, Datagridview(0).Columns.Count - 1)
                                 pos(0).Width = Col(0).Width
                                 pos(0).Visible = Col(0).Visible
                             End If
