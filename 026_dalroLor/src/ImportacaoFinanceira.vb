@@ -356,9 +356,10 @@ Public Class ImportacaoFinanceira
                         Exit Sub
                     Catch ex As Exception
                         Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name.ToString(), Nothing)
-                        ' Any other error on a line is logged and the loop goes on to the next
-                        ' line. A later line that succeeds sets ImportacaoFinalizada back to True.
+                        ' Any other error on a line is logged and the import is stopped, so it
+                        ' is not marked finished.
                         Me.ImportacaoFinalizada = False
+                        Exit Sub
                     End Try
                 Loop
             End Using
