@@ -181,6 +181,10 @@ Public Class InserirProdutosLote
 
 
             Dim QuantidadeLote As Decimal = BuscarQuantidadeLote(dadosProduto.CodigoMaterial, dadosProduto.CodigoLote)
+            ' Takes off what the entry's other rows posted on this lot: the lot's posted total less
+            ' this row's own quantity, kept at 0 or more because a row moved here from another lot
+            ' in this edit has none of its quantity on this lot yet.
+            QuantidadeLote -= Math.Max(0, BuscarQuantidadeLancadaPorLote(dadosProduto.CodigoLancamento, dadosProduto.CodigoMaterial, dadosProduto.CodigoLote) - QuantidadeLancadaPorItem)
 
             ' When the new quantity exceeds this row's lot, the row keeps its old quantity and
             ' the rest is spread over other lots below.
@@ -217,6 +221,7 @@ Public Class InserirProdutosLote
             ' Updates the edited row first. The loop below adds new rows for whatever is left
             ' in NumeroQuantidade.
             AtualizarProduto(dadosProduto)
+            dadosProduto.CodigoId = 0
 
             Dim listaLotesDisponiveis As List(Of Int32) = BuscarLotesDisponiveis(dadosProduto.CodigoMaterial)
 
