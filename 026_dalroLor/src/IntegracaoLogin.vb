@@ -141,7 +141,8 @@ Public Class IntegracaoLogin
         ' be used.
         Try
             ' A new connection object is created on every call. Any previous CnBanco_Log object is
-            ' replaced, not closed.
+            ' closed if open, then replaced.
+            If ConexaoBd.CnBanco_Log IsNot Nothing AndAlso ConexaoBd.CnBanco_Log.State = 1 Then ConexaoBd.CnBanco_Log.Close()
             ConexaoBd.CnBanco_Log = New ADODB.ConnectionClass
 
             ConexaoBd.CnBanco_Log.ConnectionTimeout = 120
@@ -199,8 +200,8 @@ Public Class IntegracaoLogin
                                           ";PWD = {2}" &
                                           ";DSQ = {3}",
                                           ConexaoBd.Endereco_Conexao,
-                                          ConexaoBd.Senha_DB,
                                           ConexaoBd.User_DB,
+                                          ConexaoBd.Senha_DB,
                                           ConexaoBd.DataBase)
 
         connectionAdoNet = String.Format("Server={0};" &
@@ -306,10 +307,10 @@ Public Class IntegracaoLogin
         Lista_Pesquisa_Configurada_Grupo_Usuario = New List(Of Pesquisa_Configurada_Grupo_Usuario)()
         CarregaVariaveisGlobaisConfiguracaoPadrao(_padroesRepositorio.ObterConfiguracoesPadraoSistema())
         CarregaVariaveisGlobaisTeclasUsuario(_usuarioRepositorio.ObterTeclasConfiguracao(Codigo_Usuario))
-        ' The timestamp uses "hh", a 12-hour clock. For example, 09:15:30 and 21:15:30 both give
-        ' "091530". The hash input is the timestamp followed by the user, branch and company
+        ' The timestamp uses "HH", a 24-hour clock. For example, 09:15:30 gives "091530" and
+        ' 21:15:30 gives "211530". The hash input is the timestamp followed by the user, branch and company
         ' codes.
-        Sessao_ID = Servico.Criptografia.GerarCodigoMD5(String.Format("{0}{1}{2}{3}", DateTime.Now.ToString("ddMMyyyyhhmmss"), Codigo_Usuario, Codigo_Filial, Codigo_Empresa), "SESSAO_SALT_PLACEHOLDER")
+        Sessao_ID = Servico.Criptografia.GerarCodigoMD5(String.Format("{0}{1}{2}{3}", DateTime.Now.ToString("ddMMyyyyHHmmss"), Codigo_Usuario, Codigo_Filial, Codigo_Empresa), "SESSAO_SALT_PLACEHOLDER")
 
     End Function
 
