@@ -8,7 +8,7 @@ Partial Public Class frm_Materiais_SubGrupo
     ''' <summary>
     ''' Bound to CnBanco with a client cursor in Load. Novo(2) and FormClosed close it.
     ''' </summary>
-    Private TbSubGrupo As ADODB.Recordset
+    Private TbSubGrupo As New ADODB.Recordset
     Private TbPermissoes As ADODB.Recordset
     Private frm_Detalhamento As String
 
