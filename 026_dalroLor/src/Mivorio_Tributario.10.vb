@@ -20,12 +20,12 @@ Partial Public Class Mivorio_Tributario
         ' Same file in the application folder on every call; each export overwrites it.
         Dim oXmlOut As New XmlTextWriter(My.Application.Info.DirectoryPath & "\Temp_XML.xml", System.Text.Encoding.UTF8)
         Dim NFeRetorno As String = ""
+        Dim Rs As ADODB.Recordset = Nothing
 
         Try
 
             Dim XmlEntrada As New XmlDocument
             Dim Str_XML As String
-            Dim Rs As ADODB.Recordset
             Dim Rs2 As ADODB.Recordset
 
             frm_Principal.st_Status.Text = "Exportando Documento Fiscal.."
@@ -39,12 +39,17 @@ Partial Public Class Mivorio_Tributario
             Rs = New ADODB.Recordset
             Rs2 = New ADODB.Recordset
 
-            Rs.ActiveConnection = ConexaoBd.CnBanco
+            ' The company and branch go as parameters; the command carries the connection.
+            Dim Cmd As New ADODB.Command
+            Cmd.ActiveConnection = ConexaoBd.CnBanco
+            Cmd.CommandText = "Select * From Business_View_WS_Mivorio_Inventario Where CodMaterial = " & Cod_Material & " And Cod_Empresa = ? And Cod_Filial = ?"
+            Cmd.Parameters.Append(Cmd.CreateParameter("Cod_Empresa", DataTypeEnum.adInteger, ParameterDirectionEnum.adParamInput, , CInt(Cod_Empresa)))
+            Cmd.Parameters.Append(Cmd.CreateParameter("Cod_Filial", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, Math.Max(1, Len(Cod_Filial)), Cod_Filial))
             ' A client-side cursor gives a real RecordCount, which the empty check below relies
             ' on.
             Rs.CursorLocation = CursorLocationEnum.adUseClient
             ' 2 and 1 are adOpenDynamic and adLockReadOnly.
-            Rs.Open("Select * From Business_View_WS_Mivorio_Inventario Where CodMaterial = " & Cod_Material & " And Cod_Empresa = " & Variaveis.Codigo_Usuario & " And Cod_Filial = ''", , 2, 1)
+            Rs.Open(Cmd, , 2, 1)
 
             Str_XML = String.Empty
 
@@ -52,6 +57,9 @@ Partial Public Class Mivorio_Tributario
             If Rs.RecordCount = 0 Then
                 ' Leaves before Loading_Inicia, so no Loading_Fim call is needed on this path.
                 MsgBox("Não Há Itens nesta nota. Nenhum Estoque Foi Gerado.", MsgBoxStyle.Critical, My.Application.Info.Title)
+                Rs.Close()
+                Rs = Nothing
+                oXmlOut.Close()
                 Exit Sub
             End If
 
@@ -79,6 +87,7 @@ Partial Public Class Mivorio_Tributario
                 End While
             End If
 
+            Rs.Close()
             Rs = Nothing
 
             oXmlOut.WriteEndElement()
@@ -146,6 +155,8 @@ Partial Public Class Mivorio_Tributario
 
             Catch ex_X As Exception
             End Try
+
+            Fechar_Recordset(Rs)
 
             ' NFeRetorno is still empty if the failure came before the service replied.
             Trata_Erros(ex.Message & Chr(10) & Reflection.MethodBase.GetCurrentMethod.Name & Chr(10) & NFeRetorno, "")
