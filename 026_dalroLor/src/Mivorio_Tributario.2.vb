@@ -76,6 +76,7 @@ Partial Public Class Mivorio_Tributario
                     MsgBox("Não foi possível exportar as Notas/Lançamentos. Faltam dados da Empresa.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                     .Close()
                     RdEmpresas = Nothing
+                    oArquivoXML.Close()
                     Exit Sub
                 End If
             End With
@@ -330,23 +331,23 @@ Partial Public Class Mivorio_Tributario
                     ' Only Tipo_Nota 2 carries the accounting value, discount and freight. Every
                     ' other type writes "0".
                     If .Fields("Tipo_Nota").Value = 2 Then
-                        oArquivoXML.WriteElementString("Valor_Contabil", CDbl(.Fields("Valor_Total").Value))
+                        oArquivoXML.WriteElementString("Valor_Contabil", Replace(CStr(CDbl(.Fields("Valor_Total").Value)), ",", "."))
                     Else
                         oArquivoXML.WriteElementString("Valor_Contabil", "0")
                     End If
                     If .Fields("Tipo_Nota").Value = 2 Then
-                        oArquivoXML.WriteElementString("Valor_Desconto_Nota", CDbl(.Fields("Valor_Desconto").Value))
+                        oArquivoXML.WriteElementString("Valor_Desconto_Nota", Replace(CStr(CDbl(.Fields("Valor_Desconto").Value)), ",", "."))
                     Else
                         oArquivoXML.WriteElementString("Valor_Desconto_Nota", "0")
                     End If
                     If .Fields("Tipo_Nota").Value = 2 Then
-                        oArquivoXML.WriteElementString("Valor_Frete", CDbl(.Fields("Vl_Frete").Value))
+                        oArquivoXML.WriteElementString("Valor_Frete", Replace(CStr(CDbl(.Fields("Vl_Frete").Value)), ",", "."))
                     Else
                         oArquivoXML.WriteElementString("Valor_Frete", "0")
                     End If
 
-                    oArquivoXML.WriteElementString("Valor_Complemento", Vl_Complemento)
-                    oArquivoXML.WriteElementString("Valor_Diferenca", Vl_Diferenca)
+                    oArquivoXML.WriteElementString("Valor_Complemento", Replace(Vl_Complemento, ",", "."))
+                    oArquivoXML.WriteElementString("Valor_Diferenca", Replace(Vl_Diferenca, ",", "."))
 
                     ' Only Situacao "A" counts as not cancelled. Any other value, including
                     ' Null-free unknown codes, writes Cancelada = 1.
@@ -556,13 +557,16 @@ Partial Public Class Mivorio_Tributario
                         oArquivoXML.WriteElementString("Valor_Documento", Replace(Format(CDbl(.Fields("Vl_Fatura_Cobranca").Value), "0.00"), ",", "."))
                         oArquivoXML.WriteEndElement()
 
+                        Dim Sequencia_Duplicata As Long = 0
+
                         While Not .EOF
 
+                            Sequencia_Duplicata = Sequencia_Duplicata + 1
+
                             oArquivoXML.WriteStartElement("Duplicata")
-                            ' The suffix is the total row count, not the row position, so every
-                            ' duplicate gets the same suffix. Three rows numbered "10" each give
-                            ' "10-3".
-                            oArquivoXML.WriteElementString("Numero", .Fields("Numero_Cobranca").Value & "-" & .RecordCount)
+                            ' The suffix is the row position, so duplicates are numbered in
+                            ' sequence. Three rows numbered "10" give "10-1", "10-2" and "10-3".
+                            oArquivoXML.WriteElementString("Numero", .Fields("Numero_Cobranca").Value & "-" & Sequencia_Duplicata)
                             ' This is the only date written as day/month/year. In .NET formatting,
                             ' "/" stands for the current culture's date separator.
                             oArquivoXML.WriteElementString("Vencimento", Format(CDate(.Fields("Data_Vencimento").Value), "dd/MM/yyyy"))
@@ -606,11 +610,11 @@ Partial Public Class Mivorio_Tributario
 
                         While Not .EOF
 
-                            ' Equal values clear both adjustments. When the liquid value is not
-                            ' below the original, the difference goes to Acrescimo for Tipo_Ajuste
-                            ' 1 and to Desconto otherwise. A liquid value below the original
-                            ' clears both. Original 50 and liquid 55 give 5 in Acrescimo (type 1)
-                            ' or in Desconto (other types), and liquid 45 gives 0.
+                            ' Equal values clear both adjustments. For Tipo_Ajuste 1, a liquid
+                            ' value above the original goes to Acrescimo. For other types, a liquid
+                            ' value below the original goes to Desconto. The other direction
+                            ' clears both. Original 50 and liquid 55 give 5 in Acrescimo (type 1),
+                            ' and liquid 45 gives 5 in Desconto (other types).
                             If .Fields("Valor_Original").Value = .Fields("Valor_Liquido").Value Then
                                 Vl_Acrescimo_Item = 0
                                 Vl_Desconto_Item = 0
@@ -626,8 +630,8 @@ Partial Public Class Mivorio_Tributario
                                         Vl_Desconto_Item = 0
                                     End If
                                 Else
-                                    If .Fields("Valor_Original").Value <= .Fields("Valor_Liquido").Value Then
-                                        Vl_Desconto_Item = .Fields("Valor_Liquido").Value - .Fields("Valor_Original").Value
+                                    If .Fields("Valor_Original").Value > .Fields("Valor_Liquido").Value Then
+                                        Vl_Desconto_Item = .Fields("Valor_Original").Value - .Fields("Valor_Liquido").Value
                                         Vl_Acrescimo_Item = 0
                                     Else
                                         Vl_Desconto_Item = 0
