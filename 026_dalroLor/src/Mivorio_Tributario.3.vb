@@ -14,6 +14,7 @@ Partial Public Class Mivorio_Tributario
         ' it is parsed below.
         Dim xmlLcto As New XmlTextWriter(My.Application.Info.DirectoryPath & "\xml_lcto", System.Text.Encoding.UTF8)
         Dim msgRet As String = ""
+        Dim rsLctoCtb As ADODB.Recordset = Nothing
         Try
             Dim documento As New XmlDocument()
 
@@ -39,7 +40,7 @@ Partial Public Class Mivorio_Tributario
 
             'Carrega os dados que serão manipulados
             'Cursor
-            Dim rsLctoCtb As New ADODB.Recordset
+            rsLctoCtb = New ADODB.Recordset
             With rsLctoCtb
                 .ActiveConnection = CnBanco
                 ' A client-side cursor makes RecordCount an exact count. The check below depends
@@ -66,6 +67,8 @@ Partial Public Class Mivorio_Tributario
                             Historico_LctoCtb = "Débito de movimento bancário -> " & rsLctoCtb.Fields.Item("Historico").Value
                         Case 3
                             Historico_LctoCtb = "Crédito de movimento bancário -> " & rsLctoCtb.Fields.Item("Historico").Value
+                        Case Else
+                            Historico_LctoCtb = ""
                     End Select
                     i = i + 1
 
@@ -87,7 +90,7 @@ Partial Public Class Mivorio_Tributario
                     ' separator, so only the decimal comma needs swapping. Example: 1234.5 under a
                     ' comma locale formats as "1234,50" and is sent as "1234.50".
                     xmlLcto.WriteElementString("Valor_Lancamento", Replace(Format(CDbl(rsLctoCtb.Fields.Item("Valor_Lancamento").Value), "0.00"), ",", "."))
-                    xmlLcto.WriteElementString("Tipo_Lancamento", rsLctoCtb.Fields.Item("Grupo_Movimento").Value)
+                    xmlLcto.WriteElementString("Tipo_Lancamento", rsLctoCtb.Fields.Item("Tipo_Lancamento").Value)
                     xmlLcto.WriteEndElement()
 
                     xmlLcto.WriteEndElement()
@@ -174,6 +177,7 @@ Partial Public Class Mivorio_Tributario
                 xmlLcto = Nothing
             Catch excp As Exception
             End Try
+            Call Fechar_Recordset(rsLctoCtb)
 
             Call Trata_Erros(ex.Message & vbNewLine & vbNewLine & "Classe : " & _
                              System.Reflection.MethodInfo.GetCurrentMethod().Name & vbNewLine & vbNewLine & _
@@ -231,6 +235,7 @@ Partial Public Class Mivorio_Tributario
             If rsCliente.RecordCount = 0 Then
                 MsgBox("Falta associar contábil para esta entidade.", MsgBoxStyle.Critical, My.Application.Info.Title)
                 XmlCtaCtb.Close()
+                rsCliente.Close()
                 Exit Sub
             End If
 
@@ -252,6 +257,7 @@ Partial Public Class Mivorio_Tributario
 
                 Do While Not rsCliente.EOF
                     Dim Nome_Conta As String = rsCliente.Fields.Item("Nome").Value
+                    Dim Codigo_Conta As String = rsCliente.Fields.Item("cod_contacontabil_plano_contas").Value
 
                     'Conta
                     With rsConta
@@ -264,19 +270,19 @@ Partial Public Class Mivorio_Tributario
                         If Usar_Alias_Plano_Contas Then
                             XmlString = "SELECT COALESCE(Codigo_Reduzido,0) as Codigo_Reduzido FROM plano_contas_alias WHERE Codigo_Conta = ? AND codigo_empresa = " & Codigo_Empresa & ";"
                             ' The alias table is searched with at most the first 10 characters of
-                            ' the name. A shorter name is used whole.
-                            Valor_Conta = Mid(Nome_Conta, 1, 10)
+                            ' the account code. A shorter code is used whole.
+                            Valor_Conta = Mid(Codigo_Conta, 1, 10)
                         Else
                             XmlString = "SELECT COALESCE(Codigo_Reduzido,0) as Codigo_Reduzido FROM plano_contas WHERE Codigo_Conta = ? AND codigo_empresa = " & Codigo_Empresa & ";"
-                            Valor_Conta = Nome_Conta
+                            Valor_Conta = Codigo_Conta
                         End If
                     Else
                         If Usar_Alias_Plano_Contas Then
                             XmlString = "SELECT COALESCE(Codigo_Reduzido,0) as Codigo_Reduzido FROM plano_contas_alias WHERE Codigo_Conta = ? AND codigo_empresa = " & Codigo_Empresa & ";"
-                            Valor_Conta = Mid(Nome_Conta, 1, 10)
+                            Valor_Conta = Mid(Codigo_Conta, 1, 10)
                         Else
                             XmlString = "SELECT COALESCE(Codigo_Reduzido,0) as Codigo_Reduzido FROM plano_contas WHERE Codigo_Conta = ? AND codigo_empresa = " & Codigo_Empresa & ";"
-                            Valor_Conta = Nome_Conta
+                            Valor_Conta = Codigo_Conta
                         End If
                     End If
                     rsConta = Abre_Consulta_Parametro(XmlString, Valor_Conta)
@@ -305,12 +311,14 @@ Partial Public Class Mivorio_Tributario
 
                         XmlCtaCtb.WriteEndElement()
                     End If
+                    rsConta.Close()
 
                     Application.DoEvents()
 
                     rsCliente.MoveNext()
                 Loop
             End If
+            rsCliente.Close()
 
             'Final
             XmlCtaCtb.WriteEndElement()
