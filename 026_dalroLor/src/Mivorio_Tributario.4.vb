@@ -12,12 +12,13 @@ Partial Public Class Mivorio_Tributario
 
         ' The writer is declared outside the Try so the Catch can close it. Creating it overwrites
         ' any earlier FatoFinanceiro.xml.
-        Dim X As New System.Xml.XmlTextWriter(My.Application.Info.DirectoryPath & "\arqxml\FatoFinanceiro.xml", System.Text.Encoding.UTF8)
+        Dim X As System.Xml.XmlTextWriter = Nothing
+        Dim RdT As ADODB.Recordset = Nothing
         Dim resposta As String = ""
         Dim StrSQL As String
         Try
+            X = New System.Xml.XmlTextWriter(My.Application.Info.DirectoryPath & "\arqxml\FatoFinanceiro.xml", System.Text.Encoding.UTF8)
 
-            Dim RdT As ADODB.Recordset
             Dim xmlDoc As New XmlDocument
             Dim Total_lancamentos As Long = 0
             Dim Ds_Historico As String
@@ -85,7 +86,7 @@ Partial Public Class Mivorio_Tributario
                         X.WriteElementString("Codigo_Centro_Custo", Mid(CStr(.Fields("Cd_Centro_Custo").Value), 1, 299))
                         ' Every period is replaced by a comma, so the value always uses a comma as
                         ' its decimal separator.
-                        X.WriteElementString("Estrangeiro", Replace(Format(CDbl(.Fields("Vl_Moeda_Estrangeira").Value), "0,00"), ".", ",", 1, -1, CompareMethod.Binary))
+                        X.WriteElementString("Estrangeiro", Replace(Format(CDbl(.Fields("Vl_Moeda_Estrangeira").Value), "0.00"), ".", ",", 1, -1, CompareMethod.Binary))
                         X.WriteElementString("Tipo_Plano_Conta", CStr(.Fields("Cd_Plano_Conta").Value))
                         X.WriteEndElement()
 
@@ -145,7 +146,7 @@ Partial Public Class Mivorio_Tributario
                 frm_Principal.st_Status.Text = "Atualizando FatoFinanceiro ..."
                 Dim Cmd As New ADODB.Command
                 Cmd.ActiveConnection = CnBanco
-                Cmd.CommandText = "UPDATE CTA_LANCAMENTO_DIARIO_XML SET St_erro = ? WHERE Cd_Lancamento_Diario = ?"
+                Cmd.CommandText = "UPDATE CTA_LANCAMENTO_DIARIO_XML SET St_erro = ? WHERE Cd_Lancamento_Diario = ? AND St_Erro = 'N'"
                 ' The size of 20 matches the 20-character slice. The parameters are positional, so
                 ' they must be appended in the order of the ? markers.
                 Cmd.Parameters.Append(Cmd.CreateParameter("St_Erro", DataTypeEnum.adVarChar, ParameterDirectionEnum.adParamInput, 20, Mid(resposta, 20, 20)))
@@ -168,6 +169,7 @@ Partial Public Class Mivorio_Tributario
                 X = Nothing
             Catch ex2 As Exception
             End Try
+            Call Fechar_Recordset(RdT)
             ' The reply is still empty if the failure happened before the web service call.
             Call Trata_Erros(ex.Message & vbNewLine & "Rotina: " & System.Reflection.MethodBase.GetCurrentMethod().Name & vbNewLine & "Resposta: " & resposta, "")
         End Try
