@@ -19,6 +19,8 @@ Partial Public Class Mivorio_Tributario
         Dim sRetorno As String = ""
         Dim sCodFiscal As String = ""
         Dim xProdutos As String
+        Dim MR As ADODB.Recordset = Nothing
+        Dim rsSecao As ADODB.Recordset = Nothing
         Try
             Dim xmldoc As New XmlDocument
             Dim q_NumLct As Long = 0
@@ -164,9 +166,9 @@ Partial Public Class Mivorio_Tributario
                         xtArquivoGerado.WriteElementString("FORNECEDOR", .Fields("CD_Fornecedor").Value)
                         xtArquivoGerado.WriteElementString("CD_LANCTO_FISCAL", .Fields("Cd_Lancamento_Fiscal").Value)
                         xtArquivoGerado.WriteElementString("FORNEC_PRINC", .Fields("CD_Fornecedor").Value)
-                        ' A DT_Fatura that IsNumeric does not accept, including DBNull, is sent as
+                        ' A DT_Fatura that is neither numeric nor a date, including DBNull, is sent as
                         ' 1980-01-01.
-                        If IsNumeric(.Fields("DT_Fatura").Value) Then
+                        If IsNumeric(.Fields("DT_Fatura").Value) OrElse IsDate(.Fields("DT_Fatura").Value) Then
                             xtArquivoGerado.WriteElementString("DT_NF", .Fields("DT_Fatura").Value)
                         Else
                             xtArquivoGerado.WriteElementString("DT_NF", "1980-01-01")
@@ -194,7 +196,7 @@ Partial Public Class Mivorio_Tributario
             End With
             frm_Principal.st_Status.Text = "Obtendo Produtos Lançados ..."
             Application.DoEvents()
-            Dim MR As New ADODB.Recordset
+            MR = New ADODB.Recordset
             ' These defaults remain when no product rows exist. CHAVE_LCTO is then "0" in every
             ' later section.
             Dim sChaveLcto As String = "0"
@@ -345,6 +347,7 @@ Partial Public Class Mivorio_Tributario
             frm_Principal.st_Status.Text = "Obtendo Impostos dos Produtos ..."
             Application.DoEvents()
             Dim rsImp As New ADODB.Recordset
+            rsSecao = rsImp
             Dim q_Desp_Acess As String = "0"
             Dim q_Desconto As String = "0"
             With rsImp
@@ -433,6 +436,7 @@ Partial Public Class Mivorio_Tributario
             frm_Principal.st_Status.Text = "Obtendo Parcelas  ..."
             Application.DoEvents()
             Dim rsParc As New ADODB.Recordset
+            rsSecao = rsParc
             With rsParc
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -474,6 +478,7 @@ Partial Public Class Mivorio_Tributario
             frm_Principal.st_Status.Text = "Obtendo Itens dos Produtos do Lançamento ..."
             Application.DoEvents()
             Dim MRT As New ADODB.Recordset
+            rsSecao = MRT
             Dim VL_DMCR_SCTC As String = 0
             Dim VL_DESC_SCTC As String = 0
             Dim VL_BC_ICMS_ST As String = 0
@@ -599,6 +604,7 @@ Partial Public Class Mivorio_Tributario
             frm_Principal.st_Status.Text = "Obtendo Rateios ..."
             Application.DoEvents()
             Dim rsRat As New ADODB.Recordset
+            rsSecao = rsRat
             With rsRat
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -665,6 +671,7 @@ Partial Public Class Mivorio_Tributario
             frm_Principal.st_Status.Text = "Obtendo Produtos dos Lançamentos CTB ..."
             Application.DoEvents()
             Dim rsCTBProd As New ADODB.Recordset
+            rsSecao = rsCTBProd
             With rsCTBProd
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -763,7 +770,7 @@ Partial Public Class Mivorio_Tributario
                     Application.DoEvents()
                     ' Single quotes in the returned note number are doubled so it stays inside the
                     ' SQL literal. The recordset returned by Execute is not used.
-                    Dim rsFatura As ADODB.Recordset = ConexaoBd.CnBanco.Execute("Update Lancamento_Fiscal Set X_Fatura_Gerada = 1 where NUM_Nota_Fiscal = '" & Replace(Mid(sRetorno, 20, 20), "'", "''") & "' And CD_Entidade_Saida = " & CStr(Cd_Lancamento))
+                    Dim rsFatura As ADODB.Recordset = ConexaoBd.CnBanco.Execute("Update Lancamento_Fiscal Set X_Fatura_Gerada = 1 where NUM_Nota_Fiscal = '" & Replace(Mid(sRetorno, 20, 20), "'", "''") & "' And CD_Lancamento_Fiscal = " & CStr(Cd_Lancamento))
                 End If
             Else
                 ' A rejected reply is reported here. Both branches then fall through to reset the
@@ -782,6 +789,8 @@ Partial Public Class Mivorio_Tributario
                 xtArquivoGerado = Nothing
             Catch erro As Exception
             End Try
+            Call Fechar_Recordset(rsSecao)
+            Call Fechar_Recordset(MR)
             ' sRetorno is empty here unless the failure happened after the service replied.
             Procedures.Trata_Erros(ex.Message & vbNewLine & "Método : " & System.Reflection.MethodBase.GetCurrentMethod().Name & vbNewLine & "Retorno: " & sRetorno, "")
         End Try
