@@ -77,7 +77,7 @@ Partial Public Class Mivorio_Tributario
             ' setting.
             Rst_Lcto_Fiscal.CursorLocation = 3
 
-            Sql = "Select * From Lancamentos_Fiscal Where Cd_Lancamento = " & Codigo_Empresa & ""
+            Sql = "Select * From Lancamentos_Fiscal Where Cd_Lancamento = " & Cd_Lancamento & ""
 
             ' CursorType 2 with LockType 1 (read-only); the client-side cursor above makes the
             ' rows a static snapshot.
@@ -330,22 +330,21 @@ Partial Public Class Mivorio_Tributario
                 Texto.WriteElementString("", Format(CDate(Rst_Nota("").Value), ""))
 
                 If Rst_Nota("").Value = 2 Then
-                    ' CStr(CDbl(...)) follows the machine's regional settings, and no
-                    ' comma-to-point replacement is applied here. These three values therefore
-                    ' carry whatever decimal separator the locale uses.
-                    Texto.WriteElementString("", CStr(CDbl(Rst_Nota("").Value)))
+                    ' CStr(CDbl(...)) follows the machine's regional settings, so a comma
+                    ' decimal separator is replaced by a point, as in the other amounts.
+                    Texto.WriteElementString("", Replace(CStr(CDbl(Rst_Nota("").Value)), ",", "."))
                 Else
                     Texto.WriteElementString("", "")
                 End If
 
                 If Rst_Nota("").Value = 2 Then
-                    Texto.WriteElementString("", CStr(CDbl(Rst_Nota("").Value)))
+                    Texto.WriteElementString("", Replace(CStr(CDbl(Rst_Nota("").Value)), ",", "."))
                 Else
                     Texto.WriteElementString("", "")
                 End If
 
                 If Rst_Nota("").Value = 2 Then
-                    Texto.WriteElementString("", CStr(CDbl(Rst_Nota("").Value)))
+                    Texto.WriteElementString("", Replace(CStr(CDbl(Rst_Nota("").Value)), ",", "."))
                 Else
                     Texto.WriteElementString("", "")
                 End If
