@@ -87,20 +87,21 @@ Partial Public Class Mivorio_Tributario
                 ' method would then skip its section. Client cursors are always static, so the
                 ' adOpenDynamic request is served as a static snapshot.
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
-                ' This query filters by company only, not by Cd_Lancamento. The EX_ flags that
+                ' This query filters by company and by Cd_Lancamento. The EX_ flags that
                 ' switch each section on or off are read from the current row of RsLct, which is
-                ' the first row returned.
+                ' this entry's row.
                 Sql = "SELECT * FROM LECTOFISCALENTRADA " & _
                        "WHERE LECTOFISCALENTRADA.CD_EMPRESA='" & Codigo_Empresa & "' " & _
-                       ""
+                       "AND LECTOFISCALENTRADA.CD_LANCAMENTO = " & Cd_Lancamento
                 .Open(Sql, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockReadOnly)
                 Sql = String.Empty
-                ' With no row for the company, the export ends before Loading_Inicia, so there is
+                ' With no row for this entry, the export ends before Loading_Inicia, so there is
                 ' no loading state to end.
                 If .RecordCount <= 0 Then
                     Dim Resposta1 As MsgBoxResult = MsgBox("Integração TMS: LCTO.FISCAL - NÃO EXISTE !!! ", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                     .Close()
                     RsLct = Nothing
+                    Arquivo.Close()
                     Exit Sub
                 End If
             End With
@@ -201,9 +202,9 @@ Partial Public Class Mivorio_Tributario
 
                         Arquivo.WriteElementString("a:usuario_final_r3", .Fields("USUARIO_FINAL_R3").Value)
                         Arquivo.WriteEndElement()
-                        .Close()
-                        rsRegistro52 = Nothing
                     End If
+                    .Close()
+                    rsRegistro52 = Nothing
                 End With
             End If
             ' ' ' ' ' ' ' ' '
@@ -273,7 +274,7 @@ Partial Public Class Mivorio_Tributario
             x_PisRec_Itens = ""
             ' Only the first considerations row is used. Rec_Nota stays open on that row until
             ' after every section, because later sections read dates and one product value from
-            ' it. If this recordset is empty, those later reads fail on EOF.
+            ' it. If this recordset is empty, the reads outside Dados Diversos fail on EOF.
             With Rec_Nota
                 .ActiveConnection = CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -478,8 +479,13 @@ Partial Public Class Mivorio_Tributario
                         Arquivo.WriteElementString("", "")
                         Arquivo.WriteElementString("", Replace(Format(CDbl(.Fields("").Value), ""), "", ""))
                         ' The date comes from the considerations row, not from this row, so every
-                        ' row in this section carries the same date.
-                        Arquivo.WriteElementString("", Format(CDate(Rec_Nota.Fields("").Value), ""))
+                        ' row in this section carries the same date. Without a considerations row
+                        ' the element is written empty.
+                        If Not Rec_Nota.EOF Then
+                            Arquivo.WriteElementString("", Format(CDate(Rec_Nota.Fields("").Value), ""))
+                        Else
+                            Arquivo.WriteElementString("", "")
+                        End If
                         Arquivo.WriteElementString("", Replace(Format(CDbl(.Fields("").Value), ""), "", ""))
                         Arquivo.WriteElementString("", Replace(Format(CDbl(.Fields("").Value), ""), "", ""))
                         Arquivo.WriteElementString("", Replace(Format(CDbl(.Fields("").Value), ""), "", ""))
