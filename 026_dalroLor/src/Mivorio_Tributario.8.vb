@@ -311,6 +311,11 @@ Partial Public Class Mivorio_Tributario
             Catch ex_1 As Exception
             End Try
 
+            Call Fechar_Recordset(Rst)
+            Call Fechar_Recordset(Rst_Informacao)
+            Call Fechar_Recordset(Rst_Itens)
+            Call Fechar_Recordset(Rst_Pis)
+
             ' Retorno is added so a service reply, if one arrived, shows up in the error report.
             Call Trata_Erros(ex.Message & vbCrLf & "Exceção no procedimento " & System.Reflection.MethodBase.GetCurrentMethod.Name & "." & vbCrLf & "XML: " & vbCrLf & Retorno, "")
 
