@@ -639,7 +639,7 @@ Partial Public Class Mivorio_Tributario
                     sXML.WriteElementString("Cst_Pis", Rst_Itens.Fields("Cd_Cst_Pis").Value)
                     sXML.WriteElementString("Vr_Base_Calculo_Pis_Item", Replace(Rst_Itens.Fields("Vr_Base_Pis_Item").Value, ",", "."))
                     sXML.WriteElementString("Aliquota_Pis_Item", Replace(Rst_Itens.Fields("Pc_Pis").Value, ",", "."))
-                    sXML.WriteElementString("Cst_Cofins", Rst_Itens.Fields("Cd_Cst_Pis").Value)
+                    sXML.WriteElementString("Cst_Cofins", Rst_Itens.Fields("Cd_Cst_Cofins").Value)
                     sXML.WriteElementString("Vr_Base_Calculo_Cofins_Item", Replace(Rst_Itens.Fields("Vr_Base_Cofins_Item").Value, ",", "."))
                     sXML.WriteElementString("Aliquota_Cofins_Item", Replace(Rst_Itens.Fields("Pc_Cofins").Value, ",", "."))
                     sXML.WriteElementString("Vr_Pis_Item", "0")
