@@ -65,6 +65,7 @@ Partial Public Class Mivorio_Tributario
                     MsgBox("Data de Contabilidade não encontrada!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                     .Close()
                     Consulta_X_Status_Servidor = Nothing
+                    MyXML.Close()
                     Exit Sub
                 End If
             End With
@@ -86,7 +87,7 @@ Partial Public Class Mivorio_Tributario
                 With Consulta
                     .ActiveConnection = ConexaoBd.CnBanco
                     .CursorLocation = CursorLocationEnum.adUseClient
-                    Dim X_Consulta As String = "Select Dt_Contabilidade From NFISCAL Where Cd_Lancamento = " + CStr(Cd_Lancamento)
+                    Dim X_Consulta As String = "Select * From NFISCAL Where Cd_Lancamento = " + CStr(Cd_Lancamento)
                     .Open(X_Consulta, , CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockReadOnly)
                     X_Consulta = String.Empty
                 End With
@@ -179,10 +180,12 @@ Partial Public Class Mivorio_Tributario
                     X_Consulta = String.Empty
                 End With
 
-                MyXML.WriteStartElement("Nota_Referenciada")
-                MyXML.WriteElementString("Chave_Nfe_Referenciada", ConsultaItens.Fields("Chave_Nfe_Referenciada").Value)
-                MyXML.WriteElementString("Cd_Lancamento", ConsultaItens.Fields("Cd_Lancamento_Referenciado").Value)
-                MyXML.WriteEndElement()
+                If ConsultaItens.RecordCount > 0 Then
+                    MyXML.WriteStartElement("Nota_Referenciada")
+                    MyXML.WriteElementString("Chave_Nfe_Referenciada", ConsultaItens.Fields("Chave_Nfe_Referenciada").Value)
+                    MyXML.WriteElementString("Cd_Lancamento", ConsultaItens.Fields("Cd_Lancamento_Referenciado").Value)
+                    MyXML.WriteEndElement()
+                End If
 
                 ConsultaItens.Close()
                 ConsultaItens = Nothing
