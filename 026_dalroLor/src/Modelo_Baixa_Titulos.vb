@@ -218,6 +218,7 @@ Public Class Modelo_Baixa_Titulos
          If Not IsNothing(Itens) Then
 
             Me.Vl_Residual = Math.Round(Valor, 2)
+            Me.Vl_Baixado = 0.0
             For Each elem As Modelo_Baixa_Titulo_Itens In Me.Itens
 
                ' Math.Round without a MidpointRounding argument rounds exact halves to the even
@@ -225,14 +226,16 @@ Public Class Modelo_Baixa_Titulos
                elem.Vl_ABaixar = Math.Round(Valor * (elem.Nr_Percentual / 100), 2)
 
                Me.Vl_Residual = Math.Round(Me.Vl_Residual - elem.Vl_ABaixar, 2)
-               Me.Vl_Baixado = Math.Round(Me.Vl_Baixado + elem.Vl_ABaixar, 2)
 
                ' Example: 60% and 50% of 100 give 60, then 50 with a residual of -10. The second
-               ' item is cut to 40, but Vl_Residual stays at -10.
+               ' item is cut to 40 and Vl_Residual returns to 0.
                If Me.Vl_Residual < 0 Then
                   'Se ficou negativo, devemos aplicar o que falta na última parcela
                   elem.Vl_ABaixar = Math.Round(elem.Vl_ABaixar + Me.Vl_Residual, 2)
+                  Me.Vl_Residual = 0.0
                End If
+
+               Me.Vl_Baixado = Math.Round(Me.Vl_Baixado + elem.Vl_ABaixar, 2)
 
             Next
 
