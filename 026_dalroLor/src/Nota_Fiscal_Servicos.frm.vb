@@ -360,6 +360,10 @@ Partial Public Class frm_Outras_Notas
             End If
 
         Catch ex As Exception
+            Try
+                ConexaoBd.CnBanco.Execute("ALTER TABLE TBL_ORDEM_SERVICO ENABLE TRIGGER TRG_TBL_ORDEM_SERVICO_REGATUALIZAR")
+            Catch
+            End Try
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, ex)
         End Try
     End Sub
