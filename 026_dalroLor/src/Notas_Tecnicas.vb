@@ -415,7 +415,7 @@ Public Class FeedNotaTecnica
             Dim Mens As String = ex.Message & vbNewLine & "Natureza do Evento: " & MethodInfo.GetCurrentMethod.Name
             Call Trata_Erros(Mens, Me.GetType.FullName, Nothing)
         Finally
-            Rst.Close()
+            Fechar_Recordset(Rst)
             Rst = Nothing
         End Try
     End Function
@@ -453,7 +453,7 @@ Public Class FeedNotaTecnica
             Call Trata_Erros(Mens, Me.GetType.FullName, Nothing)
         Finally
             SQL = String.Empty
-            Rst.Close()
+            Fechar_Recordset(Rst)
             Rst = Nothing
         End Try
     End Function
@@ -489,7 +489,7 @@ Public Class FeedNotaTecnica
     Public Sub AtualizarNotasTecnicas(ByVal Cd_Id As Integer, ByVal Cd_Id_Nota_Tecnica As String, ByVal Codigo_Usuario As Integer, ByVal Cd_Leitura_Nota_Tecnica As String, ByVal Dt_Leitura_Nota_Tecnica As DateTime)
         Try
             _notaTecnicaServico = New ConfiguracaoNotaTecnicaServico(RepositorioBaseEmpresarial.ObterInstancia)
-            _notaTecnicaServico.Inserir(ObterNotaTecnica(Codigo_Usuario, Cd_Leitura_Nota_Tecnica, Dt_Leitura_Nota_Tecnica))
+            _notaTecnicaServico.Inserir(ObterNotaTecnica(Codigo_Usuario, Cd_Id_Nota_Tecnica, Dt_Leitura_Nota_Tecnica))
         Catch ex As Exception
             Dim Mens As String = ex.Message & vbNewLine & "Natureza do Evento: " & MethodInfo.GetCurrentMethod.Name
             Call Trata_Erros(Mens, Me.GetType.FullName, Nothing)
