@@ -76,7 +76,10 @@ Partial Public Class frm_Orcamentos_Gerar_Dados_Automaticos
                     'Iniciando a transacao.
                     If Transacao_Iniciar(Me) = False Then
                         Verificar_Forma_Pagamento = False
+                        .Close()
+                        Exit Function
                     End If
+                    Verificar_Forma_Pagamento = True
 
                     'Verificando se é forma de pagamento com parcelas automaticas.
                     If Verifica_Forma_Pagamento(.Fields("CD_FORMA_PAGAMENTO").Value) = True Then
@@ -153,10 +156,11 @@ Partial Public Class frm_Orcamentos_Gerar_Dados_Automaticos
 
         Catch ex As Exception
 
-            ' The transaction is cancelled and False returned, with no message shown here.
+            ' The transaction is cancelled, the error is reported and False returned.
             Transacao_Cancelar(Me)
 
             Verificar_Forma_Pagamento = False
+            Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 
         End Try
     End Function
