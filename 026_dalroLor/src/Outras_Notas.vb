@@ -231,6 +231,8 @@ Public Class Outras_Notas
 
     Public Sub Gravar()
 
+        Me.FALHA_VALIDACAO = Nothing
+
         Try
 
             If Me.CD_CARTEIRA <= 0 Then
@@ -255,9 +257,10 @@ Public Class Outras_Notas
 
         If Me.FALHA_VALIDACAO Is Nothing Then
 
+            Dim rs As New ADODB.Recordset
+
             Try
 
-                Dim rs As New ADODB.Recordset
                 Dim Mensagem As String = ""
 
                 With rs
@@ -312,6 +315,9 @@ Public Class Outras_Notas
 
             Catch ex As Exception
                 Me.FALHA = ex
+            Finally
+                If rs.State <> ADODB.ObjectStateEnum.adStateClosed AndAlso rs.EditMode <> ADODB.EditModeEnum.adEditNone Then rs.CancelUpdate()
+                Fechar_Recordset(rs)
             End Try
 
         End If
