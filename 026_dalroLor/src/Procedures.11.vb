@@ -220,7 +220,7 @@ Partial Public Module Procedures
 			' Set the Report's print option "Page Margins"
 			report.PrintOptions.ApplyPageMargins(objCrPageMargins)
 
-			' Print errors are swallowed here. imprimiu_danfe then stays False, so the printed
+			' Print errors are reported here. imprimiu_danfe then stays False, so the printed
 			' flag is not written, but the email below is still sent.
 			Try
 				Dim imprimir_danfe As Boolean = True
@@ -251,7 +251,8 @@ Partial Public Module Procedures
 					End If
 				End If
 
-			Catch
+			Catch ex As Exception
+				Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, "", Nothing)
 			End Try
 
 			' The flag is written only after PrintToPrinter returned without an exception.
