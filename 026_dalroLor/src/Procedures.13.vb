@@ -92,7 +92,7 @@ Partial Public Module Procedures
                                                                     ' This branch runs for a Panel inside a GroupBox.
                                                                     ' Its labels are then searched one level further
                                                                     ' down.
-                                                                    If ctrls.Visible = True Then
+                                                                    If ctrls3.Visible = True Then
                                                                         For Each ctrls4 In ctrls3.Controls
                                                                             Select Case TypeName(ctrls4)
                                                                                 Case "Label"
