@@ -77,10 +77,12 @@ Partial Public Module Procedures
                                                 Dim Tecla_Tamanho As Long = Len(e.KeyCode.ToString)
                                                 Select Case e.KeyCode.ToString
                                                     Case "D0", "D1", "D2", "D3", "D4", "D5", "D6", "D7", "D8", "D9"
-                                                        ' A digit key is named "D5" (length 2), so only the
+                                                        ' A digit key is named "D5" (length 2), so the
                                                         ' tooltip's last character is taken and compared
-                                                        ' after prefixing "D".
-                                                        If e.KeyCode.ToString = "D" & Right(Controle.Items(i).ToolTipText, Tecla_Tamanho - 1) Then
+                                                        ' after prefixing "D". The character before it must
+                                                        ' not be a letter or digit, so "CTRL + F5" or
+                                                        ' "CTRL + F10" is not taken for a digit.
+                                                        If e.KeyCode.ToString = "D" & Right(Controle.Items(i).ToolTipText, Tecla_Tamanho - 1) AndAlso Not Char.IsLetterOrDigit(Left(Right(Controle.Items(i).ToolTipText, Tecla_Tamanho), 1), 0) Then
                                                             Controle.Items(i).PerformClick()
                                                             ' Only the first matching item is clicked. Returning
                                                             ' here skips the final clearing of txt_Search.
@@ -89,8 +91,9 @@ Partial Public Module Procedures
                                                     Case "NumPad0", "NumPad1", "NumPad2", "NumPad3", "NumPad4", "NumPad5", "NumPad6", "NumPad7", "NumPad8", "NumPad9"
                                                         ' A keypad key is named "NumPad5" (length 7).
                                                         ' Subtracting 6 leaves the single trailing digit of
-                                                        ' the tooltip.
-                                                        If e.KeyCode.ToString = "NumPad" & Right(Controle.Items(i).ToolTipText, Tecla_Tamanho - 6) Then
+                                                        ' the tooltip, with the same check on the character
+                                                        ' before it.
+                                                        If e.KeyCode.ToString = "NumPad" & Right(Controle.Items(i).ToolTipText, Tecla_Tamanho - 6) AndAlso Not Char.IsLetterOrDigit(Left(Right(Controle.Items(i).ToolTipText, Tecla_Tamanho - 5), 1), 0) Then
                                                             Controle.Items(i).PerformClick()
                                                             Exit Sub
                                                         End If
