@@ -20,7 +20,7 @@ Partial Public Module Procedures
     Sub SetTeclasUsuario(usuarioCodigo As Integer)
         Dim integracaoLogin As New IntegracaoLogin
         Dim usuariosRepositorio As New Mivorio.Empresarial.Repositorio.Usuarios.UsuarioRepositorio(Mivorio.Empresarial.DBO.RepositorioBaseEmpresarial.ObterInstancia)
-        integracaoLogin.CarregaVariaveisGlobaisTeclasUsuario(usuariosRepositorio.ObterTeclasConfiguracao(Variaveis.Codigo_Usuario))
+        integracaoLogin.CarregaVariaveisGlobaisTeclasUsuario(usuariosRepositorio.ObterTeclasConfiguracao(usuarioCodigo))
     End Sub
     Sub Cor_Borda(ByVal Formulario As System.Windows.Forms.Form, ByVal Campo As System.Windows.Forms.Control, ByVal Cor As System.Drawing.Color)
         Try
@@ -28,6 +28,7 @@ Partial Public Module Procedures
             Dim Borda As New System.Drawing.Pen(Cor, 2) 'Borda aumentada para 2, p/ ficar + visível.
             objBrush.DrawRectangle(Borda, New System.Drawing.Rectangle(Campo.Location, Campo.Size))
             Borda.Dispose()
+            objBrush.Dispose()
         Catch ex As Exception
             Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " + Reflection.MethodBase.GetCurrentMethod().Name, "", Nothing)
         End Try
@@ -104,12 +105,13 @@ Partial Public Module Procedures
         End Try
     End Sub
     Public Sub Deleta_RegTabela(ByVal Tabela As String, ByVal Campo As String, ByVal Valor As String)
+        Dim Tb_Itens_Delete As New Recordset
         Try
             If Len(Tabela) = 0 Then Exit Sub
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Itens a Excluir."
             Application.DoEvents()
 
-            Dim Tb_Itens_Delete As New Recordset, Strsql As String = "", Campo_Item As String = String.Empty
+            Dim Strsql As String = "", Campo_Item As String = String.Empty
 
             If Trim(X_Pdv) <> "" Then
                 If X_Pdv = True Then
@@ -166,6 +168,8 @@ Partial Public Module Procedures
 
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
+            If Tb_Itens_Delete IsNot Nothing AndAlso Tb_Itens_Delete.State = 1 AndAlso Not Tb_Itens_Delete.BOF AndAlso Not Tb_Itens_Delete.EOF Then Tb_Itens_Delete.CancelUpdate()
+            Fechar_Recordset(Tb_Itens_Delete)
             Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " + Reflection.MethodBase.GetCurrentMethod().Name, "", Nothing)
         End Try
     End Sub
