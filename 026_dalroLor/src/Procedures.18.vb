@@ -137,7 +137,7 @@ Partial Public Module Procedures
                     Case "Move previous"
                         Barra.Items.Item(X).ToolTipText = "Move para o Registro Anterior"
 
-                    Case "Total number de items"
+                    Case "Total number de items", "Total number of items"
                         Barra.Items.Item(X).ToolTipText = "Total de Registros"
 
                 End Select
