@@ -26,6 +26,7 @@ Partial Public Module Procedures
     ''' skipped, and errors are not rethrown.
     ''' </summary>
     Private Sub Get_Configuracoes_Teclas_Atalhos_Usuario(Formulario As Form, Barra As Object)
+        Dim MyRs As Recordset = Nothing
         Try
             Dim Alt As Object = Nothing,
                 Item As Object = Nothing, Controle_Nome As Object = Nothing
@@ -40,7 +41,7 @@ Partial Public Module Procedures
             ' DoEvents lets the status label repaint before the query blocks the UI thread.
             Application.DoEvents()
 
-            Dim MyRs As New Recordset
+            MyRs = New Recordset
             Dim SQL As String = ""
 
             With MyRs
@@ -144,14 +145,15 @@ Partial Public Module Procedures
                 Next
             End If
 
-            ' If an exception occurs, the Catch block takes over, so this Close and the "Pronto."
-            ' status are skipped.
+            ' If an exception occurs, the Catch block closes the recordset and the "Pronto."
+            ' status is skipped.
             MyRs.Close()
             MyRs = Nothing
 
             frm_Principal.st_Status.Text = "Pronto."
 
         Catch ex As Exception
+            Fechar_Recordset(MyRs)
             Call Trata_Erros(ex.Message & vbNewLine &
                     "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, "", Nothing)
         End Try
