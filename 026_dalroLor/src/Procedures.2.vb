@@ -282,10 +282,19 @@ Partial Public Module Procedures
 
         Dim FormAcesso As New Form
 
+        Try
+
         FormAcesso.Name = nomeFormulario
         FormAcesso.Text = tituloFormulario
 
         Procedures.Get_Permissao_Usuario(TbPermissoes, FormAcesso)
+
+        ' State 1 is adStateOpen. A failed permission query leaves the recordset closed, so access is refused.
+        If TbPermissoes.State <> 1 Then
+
+            Return False
+
+        End If
 
         ' No permission row means the screen is not configured for this user or group, so the
         ' module check decides instead.
@@ -309,6 +318,14 @@ Partial Public Module Procedures
             Return True
 
         End If
+
+        Finally
+
+            Fechar_Recordset(TbPermissoes)
+
+            FormAcesso.Dispose()
+
+        End Try
 
     End Function
 
