@@ -28,7 +28,6 @@ Partial Public Module Procedures
     Private Function Limpa_Dica_Atalho(ByVal Ds_Dica As String) As String
         Try
             'retira as descrições dos atalhos
-            Ds_Dica = Replace(Ds_Dica, " - F1", "")
             Ds_Dica = Replace(Ds_Dica, " - F2", "")
             Ds_Dica = Replace(Ds_Dica, " - F3", "")
             Ds_Dica = Replace(Ds_Dica, " - F4", "")
@@ -40,6 +39,7 @@ Partial Public Module Procedures
             Ds_Dica = Replace(Ds_Dica, " - F10", "")
             Ds_Dica = Replace(Ds_Dica, " - F11", "")
             Ds_Dica = Replace(Ds_Dica, " - F12", "")
+            Ds_Dica = Replace(Ds_Dica, " - F1", "")
 
             Limpa_Dica_Atalho = Ds_Dica
 
