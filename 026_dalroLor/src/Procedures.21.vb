@@ -233,11 +233,11 @@ Partial Public Module Procedures
                 Cod_Formulario = 0
             End If
 
-            Dim Cn_Account_Log As New SqlClient.SqlConnection(Variaveis.StringConnAdoNetBancoLOG)
+            Using Cn_Account_Log As New SqlClient.SqlConnection(Variaveis.StringConnAdoNetBancoLOG)
             Cn_Account_Log.Open()
 
             Dim InsertContas_Pagar_Log As String = String.Empty
-            Dim CmInsertContas_Pagar_Log As New SqlClient.SqlCommand
+            Using CmInsertContas_Pagar_Log As New SqlClient.SqlCommand
             Dim dicionarioLogInseridos As New Dictionary(Of String, String)
             For i_Controle As Integer = 0 To 500
                 ' A field that is Nothing in one snapshot and set in the other throws on Replace.
@@ -270,7 +270,7 @@ Partial Public Module Procedures
                         DS_LOGIN)
                     VALUES(@CD_USUARIO, @CD_CHAVE_TABELA, @CD_FORMULARIO, @DS_FORMULARIO, @DS_NOMEFORM, @DS_DATABASE_LOG, GETDATE(), @DS_CAMPO, @DS_DADOS_ATUAIS, @DS_DADOS_ANTERIORES, @DS_TABELA, @DS_LOGIN)"
 
-                        Dim CmInsertContas_Receber_Log = New SqlClient.SqlCommand(InsertContas_Pagar_Log, Cn_Account_Log)
+                        Using CmInsertContas_Receber_Log As New SqlClient.SqlCommand(InsertContas_Pagar_Log, Cn_Account_Log)
                         With CmInsertContas_Receber_Log.Parameters
                             .AddWithValue("@CD_USUARIO", Codigo_Usuario)
                             .AddWithValue("@CD_CHAVE_TABELA", Chave_PK_Tabela)
@@ -285,13 +285,16 @@ Partial Public Module Procedures
                             .AddWithValue("@DS_LOGIN", frm_Principal.st_Usuario.Text)
                         End With
                         CmInsertContas_Receber_Log.ExecuteNonQuery()
-                        dicionarioLogInseridos.Add(a_Vetor_Dados(1), a_Vetor_Dados(0))
+                        End Using
+                        dicionarioLogInseridos(a_Vetor_Dados(1)) = a_Vetor_Dados(0)
 
                     End If
                 End If
             Next
             dicionarioLogInseridos.Clear()
+            End Using
             Cn_Account_Log.Close()
+            End Using
 
             Cursor.Current = Cursors.Default
 
