@@ -98,6 +98,7 @@ Partial Public Module Procedures
                 ' 5 seconds the application closes, whether or not the user has clicked OK.
                 Dim messageBoxThread As New Threading.Thread(Sub() MessageBox.Show("FALHA DE CONEXÃO!" & vbNewLine & "Motivo: " & Erro & vbNewLine & "A APLICAÇÃO SERÁ ENCERRADA...", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation))
                 messageBoxThread.SetApartmentState(Threading.ApartmentState.STA)
+                messageBoxThread.IsBackground = True
                 messageBoxThread.Start()
                 Threading.Thread.Sleep(5000)
                 messageBoxThread.Abort()
@@ -281,6 +282,7 @@ Partial Public Module Procedures
             ' Disposing the message also releases the attached file.
             email_mensagem.Dispose()
             email_mensagem = Nothing
+            smtp.Dispose()
             smtp = Nothing
             Ds_Formulario = String.Empty
 
