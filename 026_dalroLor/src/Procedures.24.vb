@@ -172,12 +172,12 @@ Partial Public Module Procedures
                 St_CNPJ_Dest = Replace(St_CNPJ_Dest, "-", "")
                 ' With no cancellation protocol there is nothing to distribute. The recordset is
                 ' closed and the method returns before any file is touched.
-                If IsDBNull(RsNotas.Fields("NR_PROTOCOLO_NFE_CANCELAMENTO").Value) Then
+                If IsDBNull(RsNotas.Fields("NR_PROTOCOLO_NFE_CANCELAMENTO").Value) OrElse CStr(RsNotas.Fields("NR_PROTOCOLO_NFE_CANCELAMENTO").Value) = "0" Then
                     RsNotas.Close()
                     Exit Sub
                 End If
                 St_Prot_Cancel = RsNotas.Fields("NR_PROTOCOLO_NFE_CANCELAMENTO").Value
-                If Not IsDBNull(RsNotas.Fields("DT_PROTOCOLO_NFE_CANCELAMENTO").Value) Then
+                If Not IsDBNull(RsNotas.Fields("DT_PROTOCOLO_NFE_CANCELAMENTO").Value) AndAlso CDate(RsNotas.Fields("DT_PROTOCOLO_NFE_CANCELAMENTO").Value) <> #1/1/1900# Then
                     ' The date comes from Format as yyyy-MM-dd and the time from characters 12 to
                     ' 19 of the field's text form. Those characters are HH:mm:ss only when that
                     ' text reads as dd/MM/yyyy HH:mm:ss. The joined result has the shape
