@@ -449,7 +449,9 @@ Partial Public Module Procedures
 
                     ms.Close()
 
-                Else
+                ElseIf Trim(Ln_Arquivo) <> "" Then
+
+                    If Not System.IO.Directory.Exists(My.Application.Info.DirectoryPath & "\NFe\Distribuicao") Then System.IO.Directory.CreateDirectory(My.Application.Info.DirectoryPath & "\NFe\Distribuicao")
 
                     Select Case frm_Chamou
                         Case "frm_NFe_Gerenciamento_Faturamento", "frm_NFe_Gerenciamento_Outras"
