@@ -55,9 +55,7 @@ Partial Public Module Procedures
             Dim xmlNota As String
 
             ' In VB an empty Case does not continue into the next one.
-            ' "frm_Notas_Faturamento_Dinamico_Labels" and
-            ' "frm_Notas_Faturamento_Dinamico_NFSe_RPS" leave lCdLancamento and nrDocNota empty,
-            ' and so does any unlisted caller.
+            ' Any unlisted caller leaves lCdLancamento and nrDocNota empty.
             Select Case frm_Chamou
                 Case "frm_Notas_Faturamento_RPS"
 
@@ -67,12 +65,10 @@ Partial Public Module Procedures
                 Case "frm_Notas_Faturamento_NFSe_RPS", "frm_Notas_Faturamento_NFSe"
                     lCdLancamento = frm_Notas_Faturamento_NFSe.lbl_Cod.Text
                     nrDocNota = frm_Notas_Faturamento_NFSe.ed_Documento.Text
-                Case "frm_Notas_Faturamento_Dinamico_Labels"
-                Case "frm_Notas_Faturamento_Dinamico_RPS"
+                Case "frm_Notas_Faturamento_Dinamico_Labels", "frm_Notas_Faturamento_Dinamico_RPS"
                     lCdLancamento = frm_Notas_Faturamento_Dinamico.dgv_Nota.CurrentRow.Cells("CD_LANCAMENTO").Value
                     nrDocNota = frm_Notas_Faturamento_Dinamico.dgv_Nota.CurrentRow.Cells("NR_DOCUMENTO").Value
-                Case "frm_Notas_Faturamento_Dinamico_NFSe_RPS"
-                Case "frm_Notas_Faturamento_Dinamico_NFSe"
+                Case "frm_Notas_Faturamento_Dinamico_NFSe_RPS", "frm_Notas_Faturamento_Dinamico_NFSe"
                     lCdLancamento = frm_Notas_Faturamento_Dinamico.dgv_Nota.CurrentRow.Cells("CD_LANCAMENTO").Value
                     nrDocNota = frm_Notas_Faturamento_Dinamico.dgv_Nota.CurrentRow.Cells("NR_DOCUMENTO").Value
                 Case "frm_Impressao_Coletiva_Notas_Fiscais_NFSe"
@@ -289,7 +285,7 @@ Partial Public Module Procedures
 
                     ' Escrever o Retorno.
                     sw.Write("<retEvento versao=""1.00"">")
-                    sw.Write("<infEvento Id=""ID143110002359706"" xmlns=""http://www.portalfiscal.inf.br/nfe"">")
+                    sw.Write("<infEvento Id=""ID" & X_Protocolo & """ xmlns=""http://www.portalfiscal.inf.br/nfe"">")
                     sw.Write("<tpAmb>" & X_Ambiente & "</tpAmb>")
                     sw.Write("<verAplic>" & X_Versao & "</verAplic>")
                     ' The state code comes from the UF shown in the main form's status bar, not
@@ -367,14 +363,14 @@ Partial Public Module Procedures
                 ' untouched and no message is shown.
                 If File.Exists(My.Application.Info.DirectoryPath + "\RelatoriosPDF\Boleto_" & Sessao_ID & ".pdf") Then
                     ' Verifica se o Arquivo já existe.
-                    Dim fsPDF As New FileStream(My.Application.Info.DirectoryPath + "\RelatoriosPDF\Boleto_" & Sessao_ID & ".pdf", FileMode.Open, FileAccess.Read)
-
                     Dim arquivoFisico As Byte()
+                    Using fsPDF As New FileStream(My.Application.Info.DirectoryPath + "\RelatoriosPDF\Boleto_" & Sessao_ID & ".pdf", FileMode.Open, FileAccess.Read)
                     ' The upper bound is Length - 1, so the array holds exactly Length bytes. A
                     ' zero-byte file gives an empty array.
                     ReDim arquivoFisico(fsPDF.Length - 1)
                     fsPDF.Read(arquivoFisico, 0, arquivoFisico.Length)
                     fsPDF.Close()
+                    End Using
 
                     ' Only the current row, the first one matched by Filtro, receives the PDF.
                     rs_Aux.Fields("IM_BOLETO").Value = arquivoFisico
@@ -389,6 +385,9 @@ Partial Public Module Procedures
             rs_Aux = Nothing
 
         Catch ex As Exception
+            If rs_Aux IsNot Nothing AndAlso rs_Aux.State = 1 AndAlso rs_Aux.EditMode <> ADODB.EditModeEnum.adEditNone Then rs_Aux.CancelUpdate()
+            Fechar_Recordset(rs_Aux)
+
             Trata_Erros(ex.Message & vbNewLine &
                                   "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, "")
         End Try
