@@ -169,6 +169,9 @@ Partial Public Module Procedures
                             If Get_Restricoes_Pedido(Cod_Pedido) Then Exit Function
                         End If
                     End If
+                Else
+                    MsgBox("NÃO FOI POSSÍVEL ATUALIZAR O STATUS DO PEDIDO!", vbExclamation, My.Application.Info.Title)
+                    Exit Function
                 End If
 
                 'Verificando se Usuário pode Alterar Status Atual
