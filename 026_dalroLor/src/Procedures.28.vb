@@ -91,6 +91,14 @@ Partial Module Procedures
                 Id_Status_Situacao = Id_Status_Situacao_Forma_Pagto
             End If
 
+            ' Past the last workflow step there is no next status to write.
+            If Not IsNumeric(Id_Status_Situacao) Then
+                MsgBox("A da Requisição atual está Pronto para Faturamento." & vbNewLine &
+                       "Não é Possível Alterar a Situação." & vbNewLine &
+                       "Clique no Botão Faturar para Continuar o Processo.", vbExclamation + vbOKOnly, My.Application.Info.Title)
+                Exit Function
+            End If
+
             frm_Principal.st_Status.Text = "Aguarde... Atualizando Status da Requisição."
             System.Windows.Forms.Application.DoEvents()
 
