@@ -37,6 +37,8 @@ Partial Public Module Procedures
     Public Sub Gera_Desdobramento_Custos_Automatico(ByVal Comando As Long, ByVal Cod_Lancamento As String,
                                                     Optional cdContaGerencial As Integer = 0, Optional cdCentroCusto As Integer = 0,
                                                     Optional codigoObra As Integer = 0)
+        Dim Rst_Desdobramento As ADODB.Recordset = Nothing
+        Dim Rst_SQL As ADODB.Recordset = Nothing
         Try
 
             ' Cod_Lancamento is concatenated straight into every WHERE clause and passed to CInt,
@@ -55,10 +57,10 @@ Partial Public Module Procedures
                                                               Variaveis.Codigo_Empresa, "", "")
 
 
-            Dim Rst_Desdobramento As New ADODB.Recordset
+            Rst_Desdobramento = New ADODB.Recordset
             ' Rst_SQL is only ever used to append rows. It shares CnBanco with the source
             ' recordset.
-            Dim Rst_SQL As New ADODB.Recordset
+            Rst_SQL = New ADODB.Recordset
 
             With Rst_SQL
                 .ActiveConnection = CnBanco
@@ -953,12 +955,11 @@ Partial Public Module Procedures
                                         Dim ValorGerencial As Double = 0
 
                                         If notasCompraItensRetido.Count > 0 Then
-                                            ' With retained items the value is just VL_TOTAL,
-                                            ' because VL_TOTAL / VL_TOTAL is 1. For example 250.00
-                                            ' × (1 × 100) / 100 = 250.00, with IPI, ICMS ST,
+                                            ' With retained items the value is just VL_TOTAL.
+                                            ' For example 250.00 gives 250.00, with IPI, ICMS ST,
                                             ' freight, insurance, others and discounts left out.
                                             ValorGerencial =
-                                                (Rst_Desdobramento.Fields("VL_TOTAL").Value * (CDbl(Rst_Desdobramento.Fields("VL_TOTAL").Value / Rst_Desdobramento.Fields("VL_TOTAL").Value) * 100) / 100)
+                                                CDbl(Rst_Desdobramento.Fields("VL_TOTAL").Value)
                                         ElseIf blnPercentualTotal Then
                                             ' In whole-note mode the header query returns only
                                             ' DT_ENTRADA and VL_TOTAL. This branch must stay ahead
@@ -1032,6 +1033,9 @@ Partial Public Module Procedures
             ' Rows saved by earlier Update calls stay written when a later step throws; nothing
             ' here removes them. The status bar keeps its last "Aguarde..." text, because
             ' "Pronto." is skipped.
+            If Rst_SQL IsNot Nothing AndAlso Rst_SQL.State = 1 AndAlso Rst_SQL.EditMode <> EditModeEnum.adEditNone Then Rst_SQL.CancelUpdate()
+            Fechar_Recordset(Rst_SQL)
+            Fechar_Recordset(Rst_Desdobramento)
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, "", Nothing)
         End Try
 
