@@ -18,6 +18,9 @@ Partial Public Module Procedures
     Public Function setPermissoesFilial(ByVal Formulario As System.Windows.Forms.Form, ByVal Cd_CodUsuario As String, X_Permissao_Filial As Boolean) As Boolean
         Dim r_Retorno As Boolean = False
         Dim Sql As String = ""
+        Dim Rst_Usuario As ADODB.Recordset = Nothing
+        Dim Rst_Filial As ADODB.Recordset = Nothing
+        Dim Rst_PermissoesUsuario As ADODB.Recordset = Nothing
 
         Try
 
@@ -33,9 +36,9 @@ Partial Public Module Procedures
 
                 ' Client-side cursors make RecordCount an actual row count, which the RecordCount
                 ' > 0 checks rely on.
-                Dim Rst_Usuario As New ADODB.Recordset With {.ActiveConnection = ConexaoBd.CnBanco, .CursorLocation = CursorLocationEnum.adUseClient}
-                Dim Rst_Filial As New ADODB.Recordset With {.ActiveConnection = ConexaoBd.CnBanco, .CursorLocation = CursorLocationEnum.adUseClient}
-                Dim Rst_PermissoesUsuario As New ADODB.Recordset With {.ActiveConnection = ConexaoBd.CnBanco, .CursorLocation = CursorLocationEnum.adUseClient}
+                Rst_Usuario = New ADODB.Recordset With {.ActiveConnection = ConexaoBd.CnBanco, .CursorLocation = CursorLocationEnum.adUseClient}
+                Rst_Filial = New ADODB.Recordset With {.ActiveConnection = ConexaoBd.CnBanco, .CursorLocation = CursorLocationEnum.adUseClient}
+                Rst_PermissoesUsuario = New ADODB.Recordset With {.ActiveConnection = ConexaoBd.CnBanco, .CursorLocation = CursorLocationEnum.adUseClient}
 
                 Dim Rst_Auxiliar1 As New ADODB.RecordsetClass With {.ActiveConnection = ConexaoBd.CnBanco, .CursorLocation = CursorLocationEnum.adUseClient}
 
@@ -228,6 +231,12 @@ Partial Public Module Procedures
             End Try
 
             Call Trata_Erros(Exception.Message + ControlChars.NewLine + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod().Name, Formulario.Name, Nothing)
+
+        Finally
+
+            Fechar_Recordset(Rst_Usuario)
+            Fechar_Recordset(Rst_Filial)
+            Fechar_Recordset(Rst_PermissoesUsuario)
 
         End Try
 
