@@ -12,11 +12,11 @@ Partial Public Module Procedures
     Public Sub Gera_Desdobramento_Custo_Baixa_CP_de_Acordo_NF_Entrada(ByVal Cod_Lancamento As Integer, _
                                                                         ByVal Cd_id_Baixa_CP As Integer, _
                                                                         ByVal Cod_Entrada As Integer)
+        Dim rsCusto_Desdobrado As New ADODB.Recordset
+        Dim rsFinanceiro_Titulos_Pagar_Baixas As New ADODB.Recordset
+        Dim rsBanco_Dados As New ADODB.Recordset
         Try
             Dim wsql As String = String.Empty
-            Dim rsCusto_Desdobrado As New ADODB.Recordset
-            Dim rsFinanceiro_Titulos_Pagar_Baixas As New ADODB.Recordset
-            Dim rsBanco_Dados As New ADODB.Recordset
 
             With rsFinanceiro_Titulos_Pagar_Baixas
                 .ActiveConnection = ConexaoBd.CnBanco
@@ -125,6 +125,11 @@ Partial Public Module Procedures
             Call Trata_Erros(ex.Message & vbCrLf & _
                          "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, _
                          CAMINHO_PROCEDURES, Nothing)
+        Finally
+            If rsBanco_Dados.State = 1 AndAlso rsBanco_Dados.EditMode <> EditModeEnum.adEditNone Then rsBanco_Dados.CancelUpdate()
+            Fechar_Recordset(rsBanco_Dados)
+            Fechar_Recordset(rsFinanceiro_Titulos_Pagar_Baixas)
+            Fechar_Recordset(rsCusto_Desdobrado)
         End Try
 
     End Sub
