@@ -28,6 +28,8 @@ Partial Module Procedures
 
     Public Sub Atualiza_Ficha_Tecnica(Cod_Origem As Int64, Cod_Lancamento As [String], Optional Desc_Fornecedor As [String] = "",
                                       Optional Nr_Documento As [String] = "")
+        Dim Rst_Produtos_NotaFiscal As ADODB.Recordset = New ADODB.Recordset
+        Dim Rst_Atualiza_Custo As ADODB.Recordset = New ADODB.Recordset
         Try
 
             ' A non-numeric code leaves before any query runs or the status bar changes. The code
@@ -39,11 +41,8 @@ Partial Module Procedures
             frm_Principal.st_Status.Text = "Aguarde... Buscando Produtos da Nota Fiscal."
             Application.DoEvents()
 
-            Dim Rst_Produtos_NotaFiscal As ADODB.Recordset = New ADODB.Recordset
-
             Dim strSql As [String] = ""
 
-            Dim Rst_Atualiza_Custo As ADODB.Recordset = New ADODB.Recordset
             Rst_Atualiza_Custo.ActiveConnection = cnBanco
             Rst_Atualiza_Custo.CursorLocation = ADODB.CursorLocationEnum.adUseClientBatch
 
@@ -390,6 +389,9 @@ Partial Module Procedures
             ' Errors are passed to Trata_Erros and never reach the caller. Updates and history
             ' rows already executed stay in place, because no transaction wraps them.
             Trata_Erros("" & ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, "", Nothing)
+
+            Fechar_Recordset(Rst_Atualiza_Custo)
+            Fechar_Recordset(Rst_Produtos_NotaFiscal)
 
         End Try
     End Sub
