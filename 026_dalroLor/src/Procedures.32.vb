@@ -20,6 +20,7 @@ Partial Public Module Procedures
         Dim Valor_Rateado As Double
         Dim Resto_Rateado As Double
         Dim Redutor As Double
+        Dim Parcelas_Gravadas As Integer = 0
 
         ' Separate set used only by the deletion branch, which divides by the paid count instead
         ' of Nao_Atualizar.
@@ -272,6 +273,7 @@ Partial Public Module Procedures
                                         ' amount has already left Vl_Titulo through the paid
                                         ' total.
                                         If Not ValidarParcelaPossuiBaixa(Formulario.Name, Data_Grid.Rows(i - 1).Cells("NR_PARCELA").Value, Cod_Lancamento) Then
+                                            Parcelas_Gravadas += 1
                                             ' Vl_Titulo does not change inside the loop, so this
                                             ' is either true for every row or for none. When the
                                             ' open total is zero or negative, Valor_Rateado,
@@ -303,10 +305,10 @@ Partial Public Module Procedures
                                                 ' below. With 100 over 6 rows the share rounds up to
                                                 ' 16,67 and the leftover is -0,02, which becomes -2.
                                                 Resto_Rateado = Format(Vl_Titulo - (Valor_Rateado * (Data_Grid.RowCount - Nao_Atualizar)), "0.00") ' VALOR RESTANTE
-                                                ' Int rounds toward negative infinity. The "0.00"
+                                                ' Math.Round takes the nearest whole number. The "0.00"
                                                 ' text rounding just above keeps its input at whole
                                                 ' cents, so the result is the leftover in cents.
-                                                Resto_Rateado = Int(Resto_Rateado * 100)
+                                                Resto_Rateado = Math.Round(Resto_Rateado * 100)
                                                 ' APENAS PARCEALS [ABAIXO DA PRIMEIRA ATE A ATUAL - EXCLUINDO], SE O CLIENTE NAO REALIZAR O CALCULO DE MO
                                             End If
 
@@ -330,21 +332,20 @@ Partial Public Module Procedures
 
                                             End If
 
-                                            ' Leftover cents are handed out by grid position. Row
-                                            ' i gets +0,01 (or -0,01 when the leftover is
-                                            ' negative) while i - 1 is not above the leftover in
-                                            ' cents. Positions count every grid row from the top,
-                                            ' including rows this loop does not write. When the
+                                            ' Leftover cents are handed out in the order rows are
+                                            ' written. The n-th written row gets +0,01 (or -0,01
+                                            ' when the leftover is negative) while n is not above
+                                            ' the leftover in cents. When the
                                             ' leftover is zero, Redutor is never set and stays at
                                             ' its starting zero.
                                             If Resto_Rateado > 0 Then
-                                                If Resto_Rateado >= i - 1 Then
+                                                If Resto_Rateado >= Parcelas_Gravadas Then
                                                     Redutor = 0.01
                                                 Else
                                                     Redutor = 0
                                                 End If
                                             ElseIf Resto_Rateado < 0 Then
-                                                If Resto_Rateado * -1 >= i - 1 Then
+                                                If Resto_Rateado * -1 >= Parcelas_Gravadas Then
                                                     Redutor = -0.01
                                                 Else
                                                     Redutor = 0
@@ -420,7 +421,7 @@ Partial Public Module Procedures
                                         Valor_Rateado_Parcelas_Baixadas = Format(Vl_Titulo / (Data_Grid.RowCount - Objeto_Parcelas_Baixadas.QuantidadeParcelasBaixadas), "0.00") ' VALOR INTEIRO
                                         Valor_Rateado_Parcelas_Baixadas = Left(Valor_Rateado_Parcelas_Baixadas, InStr(1, Format(Valor_Rateado_Parcelas_Baixadas, "Standard"), ",") + 2)
                                         Resto_Rateado_Parcelas_Baixadas = Format(Vl_Titulo - (Valor_Rateado_Parcelas_Baixadas * (Data_Grid.RowCount - Objeto_Parcelas_Baixadas.QuantidadeParcelasBaixadas)), "0.00") ' VALOR RESTANTE
-                                        Resto_Rateado_Parcelas_Baixadas = Int(Resto_Rateado_Parcelas_Baixadas * 100)
+                                        Resto_Rateado_Parcelas_Baixadas = Math.Round(Resto_Rateado_Parcelas_Baixadas * 100)
                                     End If
 
                                     ' Same add-on rule as in the edit branch: grid position 1
@@ -435,16 +436,16 @@ Partial Public Module Procedures
 
                                     End If
 
-                                    ' Same cent rule as in the edit branch, applied to the
-                                    ' deletion share.
+                                    ' Leftover cents go to grid positions 1 up to the leftover
+                                    ' in cents, applied to the deletion share.
                                     If Resto_Rateado_Parcelas_Baixadas > 0 Then
-                                        If Resto_Rateado_Parcelas_Baixadas >= i - 1 Then
+                                        If Resto_Rateado_Parcelas_Baixadas >= i Then
                                             Redutor_Parcelas_Baixadas = 0.01
                                         Else
                                             Redutor_Parcelas_Baixadas = 0
                                         End If
                                     ElseIf Resto_Rateado_Parcelas_Baixadas < 0 Then
-                                        If Resto_Rateado_Parcelas_Baixadas * -1 >= i - 1 Then
+                                        If Resto_Rateado_Parcelas_Baixadas * -1 >= i Then
                                             Redutor_Parcelas_Baixadas = -0.01
                                         Else
                                             Redutor_Parcelas_Baixadas = 0
@@ -694,6 +695,7 @@ Partial Public Module Procedures
                                     If Not X_Deletou Then
                                         If Data_Grid.Rows(i - 1).Cells("NR_PARCELA").Value > Nr_Parcela Then
                                             If Not ValidarParcelaPossuiBaixa(Formulario.Name, Data_Grid.Rows(i - 1).Cells("NR_PARCELA").Value, Cod_Lancamento) Then
+                                                Parcelas_Gravadas += 1
                                                 If Vl_Titulo > 0 Then
                                                     ' Same split as method 1: the divisor must match the
                                                     ' rows written, or the values will not add up to
@@ -701,7 +703,7 @@ Partial Public Module Procedures
                                                     Valor_Rateado = Format(Vl_Titulo / (Data_Grid.RowCount - Nao_Atualizar), "0.00") ' VALOR INTEIRO
                                                     Valor_Rateado = Left(Valor_Rateado, InStr(1, Format(Valor_Rateado, "Standard"), ",") + 2)
                                                     Resto_Rateado = Format(Vl_Titulo - (Valor_Rateado * (Data_Grid.RowCount - Nao_Atualizar)), "0.00") ' VALOR RESTANTE
-                                                    Resto_Rateado = Int(Resto_Rateado * 100)
+                                                    Resto_Rateado = Math.Round(Resto_Rateado * 100)
                                                     ' APENAS PARCEALS [ABAIXO DA PRIMEIRA ATE A ATUAL - EXCLUINDO], SE O CLIENTE NAO REALIZAR O CALCULO DE MO
                                                 End If
 
@@ -715,16 +717,16 @@ Partial Public Module Procedures
 
                                                 End If
 
-                                                ' Same cent rule as method 1, by grid position
-                                                ' counted from the top.
+                                                ' Same cent rule as method 1, in the order rows
+                                                ' are written.
                                                 If Resto_Rateado > 0 Then
-                                                    If Resto_Rateado >= i - 1 Then
+                                                    If Resto_Rateado >= Parcelas_Gravadas Then
                                                         Redutor = 0.01
                                                     Else
                                                         Redutor = 0
                                                     End If
                                                 ElseIf Resto_Rateado < 0 Then
-                                                    If Resto_Rateado * -1 >= i - 1 Then
+                                                    If Resto_Rateado * -1 >= Parcelas_Gravadas Then
                                                         Redutor = -0.01
                                                     Else
                                                         Redutor = 0
@@ -794,7 +796,7 @@ Partial Public Module Procedures
                                             Valor_Rateado_Parcelas_Baixadas = Format(Vl_Titulo / (Data_Grid.RowCount - Objeto_Parcelas_Baixadas.QuantidadeParcelasBaixadas), "0.00") ' VALOR INTEIRO
                                             Valor_Rateado_Parcelas_Baixadas = Left(Valor_Rateado_Parcelas_Baixadas, InStr(1, Format(Valor_Rateado_Parcelas_Baixadas, "Standard"), ",") + 2)
                                             Resto_Rateado_Parcelas_Baixadas = Format(Vl_Titulo - (Valor_Rateado_Parcelas_Baixadas * (Data_Grid.RowCount - Objeto_Parcelas_Baixadas.QuantidadeParcelasBaixadas)), "0.00") ' VALOR RESTANTE
-                                            Resto_Rateado_Parcelas_Baixadas = Int(Resto_Rateado_Parcelas_Baixadas * 100)
+                                            Resto_Rateado_Parcelas_Baixadas = Math.Round(Resto_Rateado_Parcelas_Baixadas * 100)
                                         End If
 
                                         If X_Calcular_Adicional_Primeira_Parcela = False Then
@@ -808,13 +810,13 @@ Partial Public Module Procedures
                                         End If
 
                                         If Resto_Rateado_Parcelas_Baixadas > 0 Then
-                                            If Resto_Rateado_Parcelas_Baixadas >= i - 1 Then
+                                            If Resto_Rateado_Parcelas_Baixadas >= i Then
                                                 Redutor_Parcelas_Baixadas = 0.01
                                             Else
                                                 Redutor_Parcelas_Baixadas = 0
                                             End If
                                         ElseIf Resto_Rateado_Parcelas_Baixadas < 0 Then
-                                            If Resto_Rateado_Parcelas_Baixadas * -1 >= i - 1 Then
+                                            If Resto_Rateado_Parcelas_Baixadas * -1 >= i Then
                                                 Redutor_Parcelas_Baixadas = -0.01
                                             Else
                                                 Redutor_Parcelas_Baixadas = 0
