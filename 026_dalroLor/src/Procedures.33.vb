@@ -220,8 +220,8 @@ Partial Public Module Procedures
     End Function
 
     Public Sub Verifica_Ultima_Compra_Material_Atualiza_Custo_Final(Cod_Material As Integer, Cod_Filial As Integer, Cod_Empresa As Integer)
+        Dim RsBuscaUltimoKardex As ADODB.Recordset = New ADODB.Recordset
         Try
-            Dim RsBuscaUltimoKardex As ADODB.Recordset = New ADODB.Recordset
             Dim Sql_ As String = ""
 
             With RsBuscaUltimoKardex
@@ -256,6 +256,7 @@ Partial Public Module Procedures
             RsBuscaUltimoKardex = Nothing
 
         Catch ex As Exception
+            Fechar_Recordset(RsBuscaUltimoKardex)
             Trata_Erros(ex.Message & vbNewLine & "Natureza Do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, "")
         End Try
     End Sub
@@ -292,8 +293,8 @@ Partial Public Module Procedures
 
                     CnBanco.Execute("UPDATE DBO.TBL_COMPRAS_NOTAFISCAL_ENTRADA_ITENS SET VL_CUSTO_FINAL = (SELECT " & Ds_Regra & " FROM DBO.SEL_COMPRAS_NOTAFISCAL_ENTRADA_ITENS WHERE CD_ENTRADA = " & Cod_Lancamento & " AND CD_ID = " & Cod_ID & ") WHERE CD_ENTRADA  = " & Cod_Lancamento & " AND CD_ID = " & Cod_ID)
                 Case 2
-                    Ds_Regra = Replace(Ds_Regra, "AL_FCP", 0)
                     Ds_Regra = Replace(Ds_Regra, "AL_FCP_ST", 0)
+                    Ds_Regra = Replace(Ds_Regra, "AL_FCP", 0)
 
                     CnBanco.Execute("UPDATE DBO.TBL_MATERIAIS " & _
                                     "           SET VL_CUSTO_FINAL = (SELECT " & Ds_Regra & " FROM DBO.SEL_NOTAS_EMITIDAS_ITENS WHERE CD_NOTA = " & Cod_Lancamento & " AND CD_ID = " & Cod_ID & ") WHERE CD_MATERIAL = " & Cod_Material)
