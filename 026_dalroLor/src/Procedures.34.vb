@@ -13,8 +13,8 @@ Partial Module Procedures
     Public Sub Atualiza_Custo_Operacao_Recalculo(ByVal Ds_Regra As String, ByVal Cod_Lancamento As String, ByVal Cod_Material As String, ByVal Cod_ID As String, ByVal Vl_Unitario_Convertido As String, ByVal Origem As Integer, ByVal Formulario As Form)
         Try
             Dim Ds_Sql As String = ""
+            Dim Ds_SqlItens As New ADODB.Recordset
             Try
-                Dim Ds_SqlItens As New ADODB.Recordset
                 Dim Registros As New ADODB.Recordset
 
                 Dim Ds_Sql_ As String = ""
@@ -134,6 +134,7 @@ Partial Module Procedures
 
             Catch Ex As Exception
                 ' An error here is reported and the status still ends as "Pronto.".
+                Fechar_Recordset(Ds_SqlItens)
                 Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, "", Nothing)
             End Try
 
@@ -286,14 +287,17 @@ Partial Module Procedures
                             "(SEL_CONSULTA_ESTOQUE_SERIES_REQUISICAO.DT_ATUALIZACAO > TMP_MATERIAIS_ESTOQUE_NUMEROS_SERIE.DT_ATUALIZACAO)" & " AND " &
                             "SEL_CONSULTA_ESTOQUE_SERIES_REQUISICAO.X_ENTRADA = 1" & ")")
 
-            ' This runs after the clearing step above. A serial that has both kinds of later
-            ' requisition therefore ends flagged as gone.
+            ' This runs after the clearing step above. An exit that a later return of the same
+            ' serial follows is not counted.
             CnBanco.Execute("UPDATE DBO.TMP_MATERIAIS_ESTOQUE_NUMEROS_SERIE " &
                             "SET X_SAIU = 1 " &
                             "WHERE CD_USUARIO = " & Codigo_Usuario & " AND DS_NR_SERIE IN (SELECT DS_NR_SERIE " &
                             "FROM DBO.SEL_CONSULTA_ESTOQUE_SERIES_REQUISICAO " &
                             "WHERE " & Ds_Filtro & " AND " &
                             "(SEL_CONSULTA_ESTOQUE_SERIES_REQUISICAO.DT_ATUALIZACAO > TMP_MATERIAIS_ESTOQUE_NUMEROS_SERIE.DT_ATUALIZACAO)" & " AND " &
+                            "NOT EXISTS (SELECT 1 FROM DBO.SEL_CONSULTA_ESTOQUE_SERIES_REQUISICAO R_RET " &
+                            "WHERE R_RET.DS_NR_SERIE = SEL_CONSULTA_ESTOQUE_SERIES_REQUISICAO.DS_NR_SERIE AND R_RET.X_ENTRADA = 1 AND " &
+                            "R_RET.DT_ATUALIZACAO > SEL_CONSULTA_ESTOQUE_SERIES_REQUISICAO.DT_ATUALIZACAO) AND " &
                             "SEL_CONSULTA_ESTOQUE_SERIES_REQUISICAO.X_ENTRADA = 0" & ")")
 
             '--------------------------------------------------------------------------------------------------
