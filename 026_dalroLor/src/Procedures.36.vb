@@ -228,6 +228,7 @@ Partial Module Procedures
                 If .RecordCount > 0 Then
                     If MsgBox("Entidade Atual Possui Múltiplos Endereços de Entrega!" & vbCrLf & _
                               "Deseja Selecionar um Endereço?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = MsgBoxResult.No Then
+                        .Close()
                         Exit Sub
                     End If
                     ' Set before Centra_Pesquisa so the value is already in place when the search
