@@ -11,13 +11,12 @@ Partial Public Module Procedures
     ''' written, so a repeated call adds no duplicates.
     ''' </summary>
     Public Sub Desdobra_Centro_Custo_Baixa(Dados As Centro_Custo_Baixa)
+        Dim rs As Recordset = New Recordset
+        Dim rs1 As Recordset = New Recordset
 
         Try
 
             Dim ST_SQL As String = ""
-
-            Dim rs As Recordset = New Recordset
-            Dim rs1 As Recordset = New Recordset
 
             rs1.ActiveConnection = CnBanco
             rs1.CursorLocation = CursorLocationEnum.adUseClient
@@ -187,15 +186,20 @@ Partial Public Module Procedures
 
                     End With
 
-                    ' Closes the allocation recordset.
+                    ' Closes the allocation and settlement recordsets.
                     .Close()
+                    rs1.Close()
                     rs1 = Nothing
                 End If
 
             End With
 
+            Fechar_Recordset(rs)
             rs = Nothing
         Catch eTrata As Exception
+            If rs1 IsNot Nothing AndAlso rs1.State = 1 AndAlso rs1.EditMode <> EditModeEnum.adEditNone Then rs1.CancelUpdate()
+            Fechar_Recordset(rs1)
+            Fechar_Recordset(rs)
             Trata_Erros(eTrata.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, "", Nothing)
         End Try
 
@@ -207,13 +211,12 @@ Partial Public Module Procedures
     ''' if the installment item already has settlement rows.
     ''' </summary>
     Public Sub Desdobra_Centro_Custo_Baixa_Multipla_Regime_Caixa(Dados As Centro_Custo_Baixa)
+        Dim rs As Recordset = New Recordset
 
         Try
 
             Dim ST_SQL As String = String.Empty
             Dim VL_BAIXA As String = String.Empty
-
-            Dim rs As Recordset = New Recordset
 
             rs.ActiveConnection = CnBanco
             rs.CursorLocation = CursorLocationEnum.adUseClient
@@ -338,8 +341,11 @@ Partial Public Module Procedures
 
             End With
 
+            Fechar_Recordset(rs)
             rs = Nothing
         Catch eTrata As Exception
+            If rs IsNot Nothing AndAlso rs.State = 1 AndAlso rs.EditMode <> EditModeEnum.adEditNone Then rs.CancelUpdate()
+            Fechar_Recordset(rs)
             Trata_Erros(eTrata.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, "", Nothing)
         End Try
 
