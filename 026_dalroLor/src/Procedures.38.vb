@@ -16,10 +16,11 @@ Partial Public Module Procedures
       ByVal X_Valida_Estoque_Materia_Prima As Boolean) As Boolean
         ' The result starts as True. Only a stock shortfall sets it to False.
         Calcula_Estoque_OS = True
+        Dim Tabela As New ADODB.Recordset
+        Dim Tabela_Estoque_Materia_Prima As ADODB.Recordset = Nothing
         Try
             frm_Principal.st_Status.Text = "Aguarde... Verificando Matéria Prima."
             Application.DoEvents()
-            Dim Tabela As New ADODB.Recordset
             Dim SQL As String = ""
             With Tabela
                 .ActiveConnection = CnBanco
@@ -36,7 +37,7 @@ Partial Public Module Procedures
                         If X_Valida_Estoque_Materia_Prima = True Then
                             frm_Principal.st_Status.Text = "Aguarde... Verificando Estoque Matéria Prima."
                             Application.DoEvents()
-                            Dim Tabela_Estoque_Materia_Prima As New ADODB.Recordset
+                            Tabela_Estoque_Materia_Prima = New ADODB.Recordset
                             With Tabela_Estoque_Materia_Prima
                                 .ActiveConnection = CnBanco
                                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -180,15 +181,18 @@ Partial Public Module Procedures
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine _
               & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name)
+        Finally
+            Fechar_Recordset(Tabela_Estoque_Materia_Prima)
+            Fechar_Recordset(Tabela)
         End Try
     End Function
     Public Sub Grava_Historico_Alteracao_Valor_Venda_Material(ByVal Cod_Produto As String, _
       ByVal Vl_Venda_Atualizado As String, _
       Optional ByVal Vl_Venda_Anterior As String = "0", _
       Optional ByVal Ds_Motivo As String = "")
+        Dim Tb_Historico_Markup As New ADODB.RecordsetClass()
         Try
             Dim X_Vl_Venda_Anterior As String = "0"
-            Dim Tb_Historico_Markup As New ADODB.RecordsetClass()
             frm_Principal.st_Status.Text = "Aguarde... Gravando Histórico Valor de Venda do Produto."
             Application.DoEvents()
             With Tb_Historico_Markup
@@ -251,6 +255,9 @@ Partial Public Module Procedures
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine _
             & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name)
+        Finally
+            If Tb_Historico_Markup.State <> ADODB.ObjectStateEnum.adStateClosed AndAlso Tb_Historico_Markup.EditMode <> ADODB.EditModeEnum.adEditNone Then Tb_Historico_Markup.CancelUpdate()
+            Fechar_Recordset(Tb_Historico_Markup)
         End Try
     End Sub
     Public Sub Verifica_Entidade_Lancamento(ByVal Tabela As ADODB.Recordset, _
