@@ -6,6 +6,7 @@ Partial Public Module Procedures
     ''' are discarded without a message.
     ''' </summary>
     Public Sub Reprocessar_IRRF_Retido(Cd_lancamento As String)
+        Dim rs As ADODB.Recordset = Nothing
         Try
             ' Cd_lancamento is concatenated unquoted into every statement and passed to CInt, so
             ' anything non-numeric returns at once.
@@ -13,7 +14,7 @@ Partial Public Module Procedures
                 Exit Sub
             End If
             Dim Sql As String = String.Empty
-            Dim rs As New ADODB.Recordset
+            rs = New ADODB.Recordset
             rs.ActiveConnection = CnBanco
             rs.CursorLocation = ADODB.CursorLocationEnum.adUseClient
             Sql = "SELECT SUM(VL_IRRF_RETIDO_CALCULADO) AS VL_IRRF FROM TBL_NOTAS_FATURAMENTO_SERVICOS WHERE CD_LANCAMENTO = " & Cd_lancamento
@@ -24,8 +25,8 @@ Partial Public Module Procedures
                 If Not IsDBNull(rs.Fields("VL_IRRF").Value) Then
                     Dim Min_Cod As String = CStr(rs.Fields("VL_IRRF").Value)
                 End If
-                ' With no items the SUM is NULL; CDbl then throws and the empty Catch ends the
-                ' routine without notice.
+                ' With no items the SUM is NULL; CDbl then throws and the Catch closes the
+                ' recordset and ends the routine without notice.
                 If CDbl(rs.Fields("VL_IRRF").Value) > 0 Then
                     ' The same Recordset is reused, so it must be closed before the second Open.
                     If rs.State = 1 Then rs.Close()
@@ -55,6 +56,7 @@ Partial Public Module Procedures
             End If
             rs.Close() : rs = Nothing
         Catch ex As Exception
+            Fechar_Recordset(rs)
         End Try
     End Sub
 
@@ -163,9 +165,9 @@ Partial Public Module Procedures
 
     End Sub
     Public Function Get_Proxy() As WebProxy
+        Dim RK As Microsoft.Win32.RegistryKey = Nothing
         Try
             Dim retorno As WebProxy = Nothing
-            Dim RK As Microsoft.Win32.RegistryKey
 
             RK = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Internet Settings", False)
             ' Reads the current user's Internet Settings. A missing key or a ProxyEnable other
@@ -203,6 +205,8 @@ Partial Public Module Procedures
             Return retorno
         Catch ex As Exception
             Trata_Erros(String.Format("Verifique as configurações de Proxy da Rede Local.{0}{1}{2}Natureza do Evento: {3}", vbNewLine, ex.Message, vbNewLine, Reflection.MethodBase.GetCurrentMethod.Name), "Procedures")
+        Finally
+            If RK IsNot Nothing Then RK.Close()
         End Try
     End Function
 
