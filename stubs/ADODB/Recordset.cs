@@ -205,6 +205,17 @@ namespace ADODB
 
         private bool IsEditing => _newRow != null || CurrentRowIfAny()?.RowState == DataRowState.Modified;
 
+        public EditModeEnum EditMode
+        {
+            get
+            {
+                Open();
+                if (_newRow != null) return EditModeEnum.adEditAdd;
+                if (_deleted) return EditModeEnum.adEditDelete;
+                return IsEditing ? EditModeEnum.adEditInProgress : EditModeEnum.adEditNone;
+            }
+        }
+
         public object Filter
         {
             get => _filter;
