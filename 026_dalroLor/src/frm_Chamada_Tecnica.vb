@@ -119,8 +119,8 @@ Public Class frm_Chamada_Tecnica
                 Rp_Relatorio.DataDefinition.RecordSelectionFormula = Ds_Formula_Relatorio
             End If
 
-            Rp_Relatorio.DataDefinition.FormulaFields.Item("Nome_Empresa").Text = "'" & frm_Principal.st_Empresa.Text & "'"
-            Rp_Relatorio.DataDefinition.FormulaFields.Item("Titulo_Relatorio").Text = "'" & Ds_Relatorio & "'"
+            Rp_Relatorio.DataDefinition.FormulaFields.Item("Nome_Empresa").Text = "'" & Replace(frm_Principal.st_Empresa.Text, "'", "''") & "'"
+            Rp_Relatorio.DataDefinition.FormulaFields.Item("Titulo_Relatorio").Text = "'" & Replace(Ds_Relatorio, "'", "''") & "'"
 
             Dim TbDB As CrystalDecisions.CrystalReports.Engine.Database = Rp_Relatorio.Database
             Dim Clg_Tabelas As CrystalDecisions.CrystalReports.Engine.Tables = TbDB.Tables

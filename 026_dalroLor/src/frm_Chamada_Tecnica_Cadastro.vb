@@ -266,8 +266,8 @@ Public Class frm_Chamada_Tecnica_Cadastro
                 Rel_Configurar.DataDefinition.RecordSelectionFormula = Ds_Formula_Relatorio
             End If
 
-            Rel_Configurar.DataDefinition.FormulaFields("Nome_Empresa").Text = "'" + frm_Principal.st_Empresa.Text + "'"
-            Rel_Configurar.DataDefinition.FormulaFields("Titulo_Relatorio").Text = "'" + Ds_Titulo_Relatorio + "'"
+            Rel_Configurar.DataDefinition.FormulaFields("Nome_Empresa").Text = "'" + Strings.Replace(frm_Principal.st_Empresa.Text, "'", "''") + "'"
+            Rel_Configurar.DataDefinition.FormulaFields("Titulo_Relatorio").Text = "'" + Strings.Replace(Ds_Titulo_Relatorio, "'", "''") + "'"
 
             Dim Db As Database = Rel_Configurar.Database
             Dim Tb As Table

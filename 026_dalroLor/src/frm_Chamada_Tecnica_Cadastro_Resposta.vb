@@ -283,8 +283,8 @@ Public Class frm_Chamada_Tecnica_Cadastro_Resposta
             End If
 
             ' Seta Variaveis do Relatorio
-            MeuRelatorio.DataDefinition.FormulaFields("Nome_Empresa").Text = "'" & frm_Principal.st_Empresa.Text & "'"
-            MeuRelatorio.DataDefinition.FormulaFields("Titulo_Relatorio").Text = "'" & Pasta_Relatorio & "'"
+            MeuRelatorio.DataDefinition.FormulaFields("Nome_Empresa").Text = "'" & Replace(frm_Principal.st_Empresa.Text, "'", "''") & "'"
+            MeuRelatorio.DataDefinition.FormulaFields("Titulo_Relatorio").Text = "'" & Replace(Pasta_Relatorio, "'", "''") & "'"
 
             Dim MyDatabase As CrystalDecisions.CrystalReports.Engine.Database
             MyDatabase = MeuRelatorio.Database
