@@ -452,8 +452,8 @@ Partial Public Class frm_Compras_Cotacao_Multipla
             Report.DataDefinition.RecordSelectionFormula = Ds_Formula_Relatorio
 
             ' Values are wrapped in single quotes so Crystal reads them as string literals.
-            Report.DataDefinition.FormulaFields("Nome_Empresa").Text = "'" & frm_Principal.st_Empresa.Text & "'"
-            Report.DataDefinition.FormulaFields("Titulo_Relatorio").Text = "'" & Ds_Titulo_Relatorio & "'"
+            Report.DataDefinition.FormulaFields("Nome_Empresa").Text = "'" & Replace(frm_Principal.st_Empresa.Text, "'", "''") & "'"
+            Report.DataDefinition.FormulaFields("Titulo_Relatorio").Text = "'" & Replace(Ds_Titulo_Relatorio, "'", "''") & "'"
 
             ' Enviar_Email looks for this same path, which includes Sessao_ID.
             Report.ExportToDisk(ExportFormatType.PortableDocFormat, My.Application.Info.DirectoryPath & "\RelatoriosPDF\" & "Relatorio_" & Sessao_ID & ".pdf")
