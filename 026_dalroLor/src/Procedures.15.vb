@@ -124,12 +124,12 @@ Partial Public Module Procedures
                                                         Dim Tecla_Tamanho As Long = Len(e.KeyCode.ToString)
                                                         Select Case e.KeyCode.ToString
                                                             Case "D0", "D1", "D2", "D3", "D4", "D5", "D6", "D7", "D8", "D9"
-                                                                If e.KeyCode.ToString = "D" & Right(Controle.Items(i).DropDownItems.Item(j).Text, Tecla_Tamanho - 1) Then
+                                                                If e.KeyCode.ToString = "D" & Right(Controle.Items(i).DropDownItems.Item(j).Text, Tecla_Tamanho - 1) AndAlso Not Char.IsLetterOrDigit(Left(Right(Controle.Items(i).DropDownItems.Item(j).Text, Tecla_Tamanho), 1), 0) Then
                                                                     Controle.Items(i).DropDownItems.Item(j).PerformClick()
                                                                     Exit Sub
                                                                 End If
                                                             Case "NumPad0", "NumPad1", "NumPad2", "NumPad3", "NumPad4", "NumPad5", "NumPad6", "NumPad7", "NumPad8", "NumPad9"
-                                                                If e.KeyCode.ToString = "NumPad" & Right(Controle.Items(i).DropDownItems.Item(j).Text, Tecla_Tamanho - 6) Then
+                                                                If e.KeyCode.ToString = "NumPad" & Right(Controle.Items(i).DropDownItems.Item(j).Text, Tecla_Tamanho - 6) AndAlso Not Char.IsLetterOrDigit(Left(Right(Controle.Items(i).DropDownItems.Item(j).Text, Tecla_Tamanho - 5), 1), 0) Then
                                                                     Controle.Items(i).DropDownItems.Item(j).PerformClick()
                                                                     Exit Sub
                                                                 End If
