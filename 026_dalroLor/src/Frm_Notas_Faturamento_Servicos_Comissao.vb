@@ -194,7 +194,8 @@ Public Class frm_Notas_Faturamento_Servicos_Comissao
     End Sub
     Private Sub Alterar()
         Try
-            If frm_Notas_Faturamento.ed_Status.Text = "2" Or frm_Notas_Faturamento.ed_Status.Text = "99" Then
+            Dim Status_Nota As String = If(frm_Chamou = "frm_Notas_Faturamento_NFSe", frm_Notas_Faturamento_NFSe.ed_Status.Text, frm_Notas_Faturamento.ed_Status.Text)
+            If Status_Nota = "2" Or Status_Nota = "99" Then
                 MsgBox("Atenção... Nota Fiscal Nr. " & frm_Notas_Faturamento.ed_Documento.Text & " FINALIZADA OU FATURADA." & Chr(13) & "IMPOSSÍVEL FAZER ALTERAÇÕES.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                 Exit Sub
             Else
@@ -322,7 +323,7 @@ Public Class frm_Notas_Faturamento_Servicos_Comissao
                     .Fields("CD_USUARIO").Value = Codigo_Usuario
 
                     'BUSCA O MAX CÓDIGO DO ITEM
-                    Item = Busca_MaxItem("CD_ITEM", "TBL_NOTAS_FATURAMENTO_SERVICOS_COMISSOES", "CD_LANCAMENTO = " & Codigo_Sql(frm_Notas_Faturamento.lbl_Cod.Text))
+                    Item = Busca_MaxItem("CD_ITEM", "TBL_NOTAS_FATURAMENTO_SERVICOS_COMISSOES", "CD_LANCAMENTO = " & Codigo_Sql(ed_Lancamento.Text))
 
                     ed_Item.Text = Item
 
@@ -659,7 +660,7 @@ Public Class frm_Notas_Faturamento_Servicos_Comissao
 
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
-                Sql = "SELECT * FROM DBO.TBL_NOTAS_FATURAMENTO_SERVICOS_COMISSOES WHERE (CD_LANCAMENTO = " & Codigo_Sql(ed_Lancamento.Text) & ") ORDER BY CD_ITEM"
+                Sql = "SELECT * FROM DBO.TBL_NOTAS_FATURAMENTO_SERVICOS_COMISSOES WHERE (CD_LANCAMENTO = " & Codigo_Sql(ed_Lancamento.Text) & ") AND (CD_ITEM_VENDA = " & Codigo_Sql(lab_NrItem_Venda.Text) & ") ORDER BY CD_ITEM"
 
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbItem, Sql)
 
