@@ -306,10 +306,10 @@ Public Class frm_NotaFiscal_Entrada_Itens_Dados_Adicionais
                         ' Auditoria de Log das Alterações
                         ' -------------------------------------------------------
                         Vetor_Dados_Atual = Carrega_Vetor_Dados_Tela(Me)
-                        ' The log is written only from the second pass through this case onward.
-                        ' After a ReDim to a single element, the length is 1, so the first pass
-                        ' only takes a snapshot of the screen and becomes the baseline for the
-                        ' next comparison.
+                        ' The log is written against the baseline that Load takes after Localizar.
+                        ' After a ReDim to a single element, the length is 1, so that pass only
+                        ' takes a snapshot of the screen and becomes the baseline for the next
+                        ' comparison.
                         If Vetor_Dados_Anterior.Length > 1 Then
                             Grava_Vetor_Dados_Tela(Me, "TBL_COMPRAS_NOTAFISCAL_ENTRADA_ITENS", lbl_ID.Text, Vetor_Dados_Atual, Vetor_Dados_Anterior)
                         End If
@@ -564,6 +564,8 @@ Public Class frm_NotaFiscal_Entrada_Itens_Dados_Adicionais
 
             End With
 
+            Call Loading_Fim(0)
+
             frm_Principal.st_Status.Text = "Gravação Concluída com Sucesso."
 
             ' Reloading overwrites the screen with the stored values, so anything the provider
@@ -678,10 +680,13 @@ Public Class frm_NotaFiscal_Entrada_Itens_Dados_Adicionais
                     Call Loading_Fim(0)
 
                     Me.Close()
+                    Exit Sub
 
                 End If
 
             End With
+
+            Call Loading_Fim(0)
 
             ' Carrega Dados de Cabeçalho
             ' --------------------------
@@ -1002,6 +1007,8 @@ Public Class frm_NotaFiscal_Entrada_Itens_Dados_Adicionais
             ' Codigo_Pesquisado is set from lbl_ID on the line above, which
             ' Carrega_Dados_Cabecalho has just filled.
             Call Localizar()
+            ' The loaded screen is the baseline that the save compares for the change log.
+            Vetor_Dados_Anterior = Carrega_Vetor_Dados_Tela(Me)
 
         Catch Exc As Exception
 
