@@ -410,6 +410,8 @@ Public Class frm_Notas_Faturamento_Itens_Dados_Adicionais
 
             End With
 
+            Call Loading_Fim(False)
+
             ' The header is copied again from the parent window on every load, so lbl_ID always
             ' follows the line selected there.
             Call Carrega_Dados_Cabecalho()

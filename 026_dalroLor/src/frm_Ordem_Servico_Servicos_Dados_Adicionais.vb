@@ -502,6 +502,8 @@ Public Class frm_Ordem_Servico_Servicos_Dados_Adicionais
                 End If
             End With
 
+            Call Loading_Fim(False)
+
             'Carrega Cabeçalho 
             Call Carrega_Dados_Cabecalho()
 

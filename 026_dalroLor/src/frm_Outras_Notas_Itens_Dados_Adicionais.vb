@@ -549,6 +549,8 @@ Public Class frm_Outras_Notas_Itens_Dados_Adicionais
                 End If
             End With
 
+            Call Loading_Fim(False)
+
             ' CARREGA Dados do Cabeçalho
             Call Carrega_Dados_Cabecalho()
 

@@ -451,6 +451,8 @@ Public Class frm_Pedidos_Itens_Dados_Adicionais
                 End If
 
             End With
+
+            Loading_Fim(False)
             ' Localizar always ends in mode 3, so the form opens straight into editing. btn_Editar
             ' is then disabled, and closing without saving asks the user.
             Carrega_Dados_Cabecalho()
