@@ -15,6 +15,7 @@ Partial Public Module Funcoes
                                          ByRef X_Produto_Promocao As Boolean, ByRef Ds_Mensagem As String,
                                          ByRef Pr_Desconto_Maximo As String, ByVal X_Mostrar_Mensagem As Boolean,
                                          Optional ByRef Promocao As Promocao = Nothing) As String
+        Dim rs As New ADODB.Recordset
         Try
             Dim Unitario_Temp As String
             Dim Cod_Promocao As String = ""
@@ -71,7 +72,6 @@ Partial Public Module Funcoes
             Dim X As String = Format(DatePart(DateInterval.Day, Dt_Fim_A_Iterar, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1), "00") & "/" &
                 Dt_Inicio_A_Iterar.ToString("MM/yyyy")
 
-            Dim rs As New ADODB.Recordset
             Comando = ""
 
             With rs
@@ -304,6 +304,7 @@ Final:
         Catch ex As Exception
             ' On error the price field keeps whatever was written before the failure, and that
             ' text is still returned.
+            Fechar_Recordset(rs)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, txt_Unitario.FindForm.Name, Nothing)
             If X_Mostrar_Mensagem = False Then
                 Ds_Mensagem = ""
