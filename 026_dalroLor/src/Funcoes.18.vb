@@ -296,7 +296,7 @@ Partial Public Module Funcoes
                                             If Vetor(I).IndexOf("#") >= 0 Then
                                                 Complemento = Replace(Vetor(I), "#", "")
                                                 For X = 0 To .Fields.Count - 1
-                                                    Complemento = Replace(Complemento, "@" & .Fields(X).Name, .Fields(X).Value)
+                                                    Complemento = Regex.Replace(Complemento, "@" & .Fields(X).Name & "\b", CStr(.Fields(X).Value).Replace("$", "$$"))
                                                 Next
                                                 Complemento = Replace(Complemento, ".", "")
                                                 Complemento = Replace(Complemento, ",", ".")
