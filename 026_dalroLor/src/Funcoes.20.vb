@@ -353,7 +353,7 @@ Partial Public Module Funcoes
                         ' Multi-line rules are rebuilt line by line. A single-line rule is filled
                         ' as a whole in the Else branch, which is the only path that fills the
                         ' @VL_REDUCAO_ placeholders explicitly; @AL_ICMS_ANTIGA is filled
-                        ' explicitly there and on calculation lines.
+                        ' explicitly there and on every line of a multi-line rule.
                         If Array_Obs_Regra.Length > 1 Then
 
                             Ds_Obs_Regra = "" 'Para pegar a regra linha linha
@@ -544,6 +544,8 @@ Partial Public Module Funcoes
                                         Ds_Obs_Regra = Replace(Ds_Obs_Regra, "@AL_FCP", al_FCP)
 
                                     End If
+
+                                    Ds_Obs_Regra = Replace(Ds_Obs_Regra, "@AL_ICMS_ANTIGA", al_ICMS_Antiga)
 
                                     ' Replacements again run in SELECT column order, so longer
                                     ' names that extend shorter ones must come first in the column
