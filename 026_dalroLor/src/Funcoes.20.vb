@@ -367,6 +367,7 @@ Partial Public Module Funcoes
                                 ' query.
                                 Array_Obs_Regra(l) = Replace(Array_Obs_Regra(l), "VL_FCP", "VL_FCP_ICMS")
                                 Array_Obs_Regra(l) = Replace(Array_Obs_Regra(l), "VL_FCP_ICMS_ST", "VL_FCP_ST")
+                                Array_Obs_Regra(l) = Replace(Array_Obs_Regra(l), "VL_FCP_ICMS_ICMS", "VL_FCP_ICMS")
 
                                 ' A "#" marks a calculation line. The marker is dropped, the
                                 ' placeholders are filled, and the line is evaluated on its own by
@@ -625,10 +626,11 @@ Partial Public Module Funcoes
                             ' queries alias the column as 0.
                             Ds_Obs_Regra = Replace(Ds_Obs_Regra, "@AL_ICMS_ANTIGA", al_ICMS_Antiga)
 
-                            ' This is the same rename pair as in the line-by-line path; keep the
-                            ' two lines in this order.
+                            ' These are the same renames as in the line-by-line path; keep the
+                            ' lines in this order.
                             Ds_Obs_Regra = Replace(Ds_Obs_Regra, "VL_FCP", "VL_FCP_ICMS")
                             Ds_Obs_Regra = Replace(Ds_Obs_Regra, "VL_FCP_ICMS_ST", "VL_FCP_ST")
+                            Ds_Obs_Regra = Replace(Ds_Obs_Regra, "VL_FCP_ICMS_ICMS", "VL_FCP_ICMS")
 
                             Ds_Obs_Regra = Replace(Ds_Obs_Regra, "@AL_FCP_ST", al_FCP_ST)
                             Ds_Obs_Regra = Replace(Ds_Obs_Regra, "@AL_FCP", al_FCP)
