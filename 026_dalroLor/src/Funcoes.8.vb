@@ -287,7 +287,7 @@ Partial Public Module Funcoes
                         Dim vSumPedidosAberto As String
 
                         ' Same open-order sum as for lots, filtered by warehouse instead of lot.
-                        vSumPedidosAberto = Sum_Campo_Tabela("NR_QUANTIDADE", "SEL_PEDIDOS_ITENS", "CD_MATERIAL = " & Cd_Material & " AND X_FINALIZACAO = 0 AND X_PERDIDO = 0 AND X_ORCAMENTO = 0 AND CD_EMPRESA = " & Codigo_Empresa & " AND CD_FILIAL = " & Codigo_Filial & " AND CD_ALMOXARIFADO = " & Cod_Almoxarifado & clausulaCodigoPedidoAtual)
+                        vSumPedidosAberto = Sum_Campo_Tabela("NR_QUANTIDADE", "SEL_PEDIDOS_ITENS", "CD_MATERIAL = " & Cd_Material & " AND X_FINALIZACAO = 0 AND X_PERDIDO = 0 AND X_ORCAMENTO = 0 AND CD_EMPRESA = " & Codigo_Empresa & " AND CD_FILIAL = " & Cd_Filial & " AND CD_ALMOXARIFADO = " & Cod_Almoxarifado & clausulaCodigoPedidoAtual)
                         'Analisar o Retorno do Recordset
                         If Rst_Pesq.RecordCount > 0 Then
 
@@ -447,7 +447,7 @@ Partial Public Module Funcoes
                     Dim vSumPedidosAberto As String
 
                     ' Here, open orders of the material in every lot and warehouse count.
-                    vSumPedidosAberto = Sum_Campo_Tabela("NR_QUANTIDADE", "SEL_PEDIDOS_ITENS", "CD_MATERIAL = " & Cd_Material & " AND X_FINALIZACAO = 0 AND X_PERDIDO = 0 AND X_ORCAMENTO = 0 AND CD_EMPRESA = " & Codigo_Empresa & " AND CD_FILIAL = " & Codigo_Filial & clausulaCodigoPedidoAtual)
+                    vSumPedidosAberto = Sum_Campo_Tabela("NR_QUANTIDADE", "SEL_PEDIDOS_ITENS", "CD_MATERIAL = " & Cd_Material & " AND X_FINALIZACAO = 0 AND X_PERDIDO = 0 AND X_ORCAMENTO = 0 AND CD_EMPRESA = " & Codigo_Empresa & " AND CD_FILIAL = " & Cd_Filial & clausulaCodigoPedidoAtual)
                     'Analisar o Retorno do Recordset
                     If Rst_Pesq.RecordCount > 0 Then
 
