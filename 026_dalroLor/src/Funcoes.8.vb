@@ -351,7 +351,7 @@ Partial Public Module Funcoes
                                 Else
                                     txt_DescCampo = txt_DescCampo & "PRODUTO: " & Rst_Pesq.Fields("CD_MATERIAL").Value & " - " & Rst_Pesq.Fields("DS_MATERIAL").Value & vbNewLine _
                                                     & "Estoque Disponível: " & Rst_Pesq.Fields("NR_ESTOQUE_DISPONIVEL").Value & "     Quantidade Solicitada: " & Nr_Quantidade & vbNewLine _
-                                                    & "Quantidade Outros Pedidos: " & vSumPedidosAberto & "     Diferença: " & Calculo
+                                                    & "Quantidade Outros Pedidos: " & vSumPedidosAberto & "     Diferença: " & Calculo & vbNewLine
 
                                     frm_Principal.st_Status.Text = "Aguarde... Gravando Dados Validação Estoque."
                                     Application.DoEvents()
@@ -496,7 +496,7 @@ Partial Public Module Funcoes
                             Else
                                 txt_DescCampo = txt_DescCampo & "PRODUTO: " & Rst_Pesq.Fields("CD_MATERIAL").Value & " - " & Rst_Pesq.Fields("DS_MATERIAL").Value & vbNewLine _
                                 & "Estoque Disponível: " & Rst_Pesq.Fields("NR_ESTOQUE_DISPONIVEL").Value & "     Quantidade Solicitada: " & Nr_Quantidade & vbNewLine _
-                                & "Quantidade Outros Pedidos: " & vSumPedidosAberto & "     Diferença: " & Calculo
+                                & "Quantidade Outros Pedidos: " & vSumPedidosAberto & "     Diferença: " & Calculo & vbNewLine
 
                                 frm_Principal.st_Status.Text = "Aguarde... Gravando Dados Validação Estoque."
                                 Application.DoEvents()
