@@ -384,7 +384,8 @@ Partial Public Module Funcoes
 
                         Else
                             ' A warehouse with no kardex row counts as zero stock and always
-                            ' fails. The user's earlier rows are deleted here as well.
+                            ' fails. The user's earlier rows for this material and warehouse are
+                            ' deleted here as well.
                             Dim Calculo_Sem_Registro As Double
 
                             Calculo_Sem_Registro = (0 - Nr_Quantidade - vSumPedidosAberto)
@@ -398,7 +399,7 @@ Partial Public Module Funcoes
                                 & "Estoque Disponível: 0,00     Quantidade Solicitada: " & Nr_Quantidade & vbNewLine
 
                                 'Deletamnos Caso exista item na temporaria referente a este erro, para não duplicar as informações.
-                                ConexaoBd.CnBanco.Execute("DELETE FROM DBO.TMP_VALIDACAO_ESTOQUE WHERE CD_USUARIO = " & Codigo_Usuario)
+                                ConexaoBd.CnBanco.Execute("DELETE FROM DBO.TMP_VALIDACAO_ESTOQUE WHERE CD_USUARIO = " & Codigo_Usuario & " AND CD_MATERIAL = " & Cd_Material & " AND CD_ALMOXARIFADO = " & Cod_Almoxarifado)
 
                                 frm_Principal.st_Status.Text = "Aguarde... Gravando Dados Validação Estoque."
                                 Application.DoEvents()
