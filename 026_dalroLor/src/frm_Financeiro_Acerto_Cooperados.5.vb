@@ -279,7 +279,7 @@ Partial Public Class frm_Financeiro_Acerto_Cooperados
                         ' The remainder is kept in whole cents. Example: a balance of 100.00 over
                         ' 3 instalments gives 33.33 each and a remainder of 100.00 - 99.99 = 1
                         ' cent; 200.00 over 3 gives 66.67 each and a remainder of -1 cent.
-                        vRestoOrigem = Int(vRestoOrigem * 100)
+                        vRestoOrigem = Math.Round(vRestoOrigem * 100)
                     End If
 
                     If vValor > 0 Then

@@ -140,7 +140,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
                         Resto = CDbl(Format(Valor_Total - (Valor * Rst_Qry.RecordCount), "0.00"))
                         ' Resto is now a whole number of cents. It can be negative when rounding
                         ' Valor up overshoots the total.
-                        Resto = Int(Resto * 100)
+                        Resto = Math.Round(Resto * 100)
                     End If
                     ' A total too small to give a cent per row, such as 0.01 over 3 rows, rounds
                     ' Valor to 0. In that case no instalment is written.
@@ -239,7 +239,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
                         Valor = CDbl(Format(Valor_Total / Rst_Qry.RecordCount, "0.00"))
                         Valor = CDbl(Strings.Left(Valor, InStr(1, Format(Valor, "Standard"), ",") + 2))
                         Resto = CDbl(Format(Valor_Total - (Valor * Rst_Qry.RecordCount), "0.00"))
-                        Resto = Int(Resto * 100)
+                        Resto = Math.Round(Resto * 100)
                     End If
                     If Valor > 0 Then
                         Do While Not .EOF

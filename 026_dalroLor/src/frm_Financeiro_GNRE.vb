@@ -826,7 +826,7 @@ Public Class frm_Financeiro_GNRE
                     vl_parcela = Format(Vlt / CDec(Tb_Pesquisa.RecordCount), "0.00")
                     vl_parcela = Strings.Left(vl_parcela, InStr(1, Format(vl_parcela, "Standard"), ",") + 2)
                     Resto = Format(Vlt - (vl_parcela * CDec(Tb_Pesquisa.RecordCount)), "0.00")
-                    Resto = Int(Resto * 100)
+                    Resto = Math.Round(Resto * 100)
                 End If
 
                 If vl_parcela > 0 Then
