@@ -190,7 +190,7 @@ Partial Public Module Procedures
                 End If
                 ' verAplic takes the cancellation version when present and the NF-e version
                 ' otherwise.
-                If Not IsDBNull(RsNotas.Fields("DS_VERSAO_NFE_CANCELAMENTO").Value) Then
+                If Not IsDBNull(RsNotas.Fields("DS_VERSAO_NFE_CANCELAMENTO").Value) AndAlso CStr(RsNotas.Fields("DS_VERSAO_NFE_CANCELAMENTO").Value) <> "0" Then
                     St_Ds_Ver = RsNotas.Fields("DS_VERSAO_NFE_CANCELAMENTO").Value
                 Else
                     St_Ds_Ver = RsNotas.Fields("DS_VERSAO_NFE").Value
