@@ -276,6 +276,7 @@ Partial Public Module Procedures
             Ds_Regra = Replace(Ds_Regra, "@", "")
             Ds_Regra = Replace(Ds_Regra, "VL_FCP", "VL_FCP_ICMS")
             Ds_Regra = Replace(Ds_Regra, "VL_FCP_ICMS_ST", "IsNull(VL_FCP_ST, 0)")
+            Ds_Regra = Replace(Ds_Regra, "VL_FCP_ICMS_ICMS", "VL_FCP_ICMS")
 
             If Vl_Unitario_Convertido > 0 Then
                 Ds_Regra = Replace(Ds_Regra, "VL_UNITARIO", "VL_UNITARIO_CONVERTIDO")

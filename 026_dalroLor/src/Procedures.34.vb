@@ -91,6 +91,7 @@ Partial Module Procedures
                                 Ds_Sql = Replace(Ds_Sql, "VL_ADUANEIRO", "0")
 
                                 Ds_Sql = Replace(Ds_Sql, "VL_FCP", "VL_FCP_ICMS")
+                                Ds_Sql = Replace(Ds_Sql, "VL_FCP_ICMS_ICMS", "VL_FCP_ICMS")
 
                             Case 2 'NOTAS EMITIDAS
                                 ' Maps the formula's names onto the issued-note item columns.
@@ -105,6 +106,7 @@ Partial Module Procedures
                                 Ds_Sql = Replace(Ds_Sql, "VL_DESPESAS_ACESSORIAS", "0")
 
                                 Ds_Sql = Replace(Ds_Sql, "VL_FCP", "VL_FCP_ICMS")
+                                Ds_Sql = Replace(Ds_Sql, "VL_FCP_ICMS_ICMS", "VL_FCP_ICMS")
                         End Select
 
                         If Trim(Ds_Sql) <> "" Then
