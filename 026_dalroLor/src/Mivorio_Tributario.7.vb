@@ -9,13 +9,7 @@ Partial Public Class Mivorio_Tributario
     ''' flag on RsLct. X_Exportacao_Unica only controls whether the success message is shown.
     ''' </summary>
     Public Sub LctoFisEnt_Compras(ByVal Cd_Lancamento As Integer, ByVal X_Exportacao_Unica As Boolean, ByVal X_Integracao_WebService As Boolean)
-        Dim Arquivo As System.Xml.XmlTextWriter
-        ' The writer is created before the Try, so a failure here, such as a missing
-        ' Integradores\Tributario folder, is not handled by the Catch below and reaches the
-        ' caller. Each run truncates and rewrites the same file, which is read back later for the
-        ' web service call. Encoding.UTF8 writes a byte-order mark that File.OpenText recognises
-        ' when reading it back.
-        Arquivo = New System.Xml.XmlTextWriter(My.Application.Info.DirectoryPath & "\Integradores\Tributario\nMivorioTributarioExport.xml", System.Text.Encoding.UTF8)
+        Dim Arquivo As System.Xml.XmlTextWriter = Nothing
 
         ' Declared outside the Try so the Catch can append the service reply to its error text. It
         ' stays empty when the failure happens before the call.
@@ -23,6 +17,13 @@ Partial Public Class Mivorio_Tributario
         Dim x_Nome_Fornecedor As String = ""
 
         Try
+            ' The writer is created inside the Try, so a failure here, such as a missing
+            ' Integradores\Tributario folder, is reported by the Catch below. Each run truncates and
+            ' rewrites the same file, which is read back later for the web service call.
+            ' Encoding.UTF8 writes a byte-order mark that File.OpenText recognises when reading it
+            ' back.
+            Arquivo = New System.Xml.XmlTextWriter(My.Application.Info.DirectoryPath & "\Integradores\Tributario\nMivorioTributarioExport.xml", System.Text.Encoding.UTF8)
+
             Dim doc As New XmlDocument
 
             ' Each counter starts at 0 on every call and numbers the rows of its own section from
