@@ -1,0 +1,162 @@
+Imports System.IO
+Imports System.Reflection
+Imports dalroLor
+
+''' <summary>
+''' The exports of the tax integration (Mivorio_Tributario) as a screen runs them for one entry, against a schema of
+''' this test in the PostgreSQL test database. Each export writes its XML to a file in the program's folder, reads it
+''' back and sends it to the web service, which the test has none of: what the export wrote is read from that file.
+''' </summary>
+Public Class Mivorio_Tributario_Exportacao_Tests
+
+    ''' <summary>The program's folder (My.Application.Info.DirectoryPath), where the exports write their files.</summary>
+    Private Shared Function Pasta() As String
+        Dim Projeto = GetType(frm_Principal).Assembly.GetType("dalroLor.My.MyProject")
+        Dim Aplicacao = Projeto.GetProperty("Application", BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Nothing)
+        Dim Info = Aplicacao.GetType().GetProperty("Info").GetValue(Aplicacao)
+        Return CStr(Info.GetType().GetProperty("DirectoryPath").GetValue(Info))
+    End Function
+
+    Private Const Empresa_Sem_Secoes As String =
+        "CREATE TABLE CADEMP (CD_EMPRESA INT, X_Nota BOOLEAN, X_Nota_Referenciada BOOLEAN, X_Lancamento BOOLEAN, X_Cobranca BOOLEAN, X_Itens_Nf BOOLEAN, X_Pis_Cofins BOOLEAN, X_GNRE BOOLEAN, X_Impostos BOOLEAN);" &
+        "CREATE TABLE LANCAMENTO_FISCAL_SAIDA (Cd_Lancamento INT);"
+
+    ''' <summary>
+    ''' The user exports an outgoing invoice while the company has no CADEMP row, is told so, and exports again: the
+    ''' second export runs too and tells the same, as the first one released its file.
+    ''' </summary>
+    <Fact>
+    Public Sub Outras_saidas_sem_dados_da_empresa_deixam_a_proxima_exportacao_abrir_o_arquivo()
+        Dim Mensagens = Tela_Teste.Na_Filial("i91e_vendas_sem_empresa", Empresa_Sem_Secoes, AddressOf Tela_Teste.Sem_Dialeto,
+            Sub()
+                Dim Exportacao As New Mivorio_Tributario
+                Exportacao.LctoFisSai_Outras_Notas_Saidas(10, True)
+                Exportacao.LctoFisSai_Outras_Notas_Saidas(10, True)
+            End Sub)
+        Assert.Equal({"Data de Contabilidade não encontrada!", "Data de Contabilidade não encontrada!"}, Mensagens.ToArray())
+    End Sub
+
+    ''' <summary>
+    ''' The company exports the invoice data (X_Nota): the invoice 10 of the entry is written to the file the export
+    ''' sends, with its entry code and number.
+    ''' </summary>
+    <Fact>
+    Public Sub Outras_saidas_com_dados_da_nota_gravam_a_nota_no_arquivo()
+        Dim Texto As String = Nothing
+        Tela_Teste.Na_Filial("i91e_vendas_nota", Empresa_Sem_Secoes &
+            "INSERT INTO CADEMP VALUES (1, TRUE, FALSE, FALSE, FALSE, FALSE, FALSE, FALSE, FALSE);" &
+            "CREATE TABLE NFISCAL (Cd_Lancamento INT, Nr_Nota_Fiscal INT, Nr_Sequencia INT, Cd_Modelo_Nota VARCHAR(2), Nr_Documento INT, NM_Empresa VARCHAR(40)," &
+            " Data_Emissao VARCHAR(10), Cd_Operacao_Fiscal VARCHAR(5), Es_Nota_Fiscal VARCHAR(1), X_Nr_Finalidade_NfE INT, Dt_Contabilidade VARCHAR(10), X_ECF VARCHAR(5)," &
+            " Tp_Documento INT, X_Cupom BOOLEAN, Cd_Documento_Importacao VARCHAR(10), DT_Declaracao_Importacao VARCHAR(10), Aliquota_Diferimento_Icms INT, X_Observacao VARCHAR(20));" &
+            "INSERT INTO NFISCAL VALUES (10, 345, 1, '55', 345, NULL, '2026-12-01', '5.102', 'S', NULL, '2026-12-01', '', NULL, FALSE, NULL, NULL, NULL, '')",
+            AddressOf Tela_Teste.Sem_Dialeto,
+            Sub()
+                Call New Mivorio_Tributario().LctoFisSai_Outras_Notas_Saidas(10, False)
+                Texto = File.ReadAllText(Path.Combine(Pasta(), "Xml_Entrada.xml"))
+            End Sub)
+        Assert.Contains("<Cd_Lancamento>10</Cd_Lancamento><Nr_Nota_Fiscal>345</Nr_Nota_Fiscal>", Texto)
+    End Sub
+
+    ''' <summary>
+    ''' The company exports referenced notes (X_Nota_Referenciada) and the invoice refers to none, as most do: the file
+    ''' the export sends carries no referenced note, and the export goes on to the later sections.
+    ''' </summary>
+    <Fact>
+    Public Sub Outras_saidas_sem_nota_referenciada_nao_gravam_nota_referenciada()
+        Dim Texto As String = Nothing
+        Tela_Teste.Na_Filial("i91e_vendas_referenciada", Empresa_Sem_Secoes &
+            "INSERT INTO CADEMP VALUES (1, FALSE, TRUE, FALSE, FALSE, FALSE, FALSE, FALSE, FALSE);" &
+            "CREATE TABLE NFISCAL_REFERENCIADA (Cd_Lancamento INT, Chave_Nfe_Referenciada VARCHAR(44), Cd_Lancamento_Referenciado INT)",
+            AddressOf Tela_Teste.Sem_Dialeto,
+            Sub()
+                Call New Mivorio_Tributario().LctoFisSai_Outras_Notas_Saidas(10, False)
+                Texto = File.ReadAllText(Path.Combine(Pasta(), "Xml_Entrada.xml"))
+            End Sub)
+        Assert.DoesNotContain("Nota_Referenciada", Texto)
+    End Sub
+
+    ''' <summary>
+    ''' The inventory export of material 7 for company 1, branch 1, which the inventory view holds: the material's stock
+    ''' is written to the file the export sends, and no "no items" message is shown.
+    ''' </summary>
+    <Fact>
+    Public Sub Inventario_da_empresa_e_filial_grava_o_estoque_do_material()
+        Dim Texto As String = Nothing
+        Dim Mensagens = Tela_Teste.Na_Filial("i91e_inventario",
+            "CREATE TABLE Business_View_WS_Mivorio_Inventario (CodMaterial INT, Cod_Empresa INT, Cod_Filial VARCHAR(5), QtdEstoque NUMERIC(12,2), Vlr_Contabil NUMERIC(12,2));" &
+            "INSERT INTO Business_View_WS_Mivorio_Inventario VALUES (7, 1, '1', 12.5, 30)",
+            AddressOf Tela_Teste.Sem_Dialeto,
+            Sub()
+                Call New Mivorio_Tributario().Inventario(7, "1", "1", "01", False)
+                Texto = File.ReadAllText(Path.Combine(Pasta(), "Temp_XML.xml"))
+            End Sub)
+        Assert.DoesNotContain("Não Há Itens nesta nota. Nenhum Estoque Foi Gerado.", Mensagens)
+        Assert.Contains("<Cod_Item>7</Cod_Item>", Texto)
+    End Sub
+
+    ''' <summary>
+    ''' The transfer entries of daily entry 5 are exported, one with a foreign-currency value of 1.5: the file sends it
+    ''' as "1,50", with its decimals.
+    ''' </summary>
+    <Fact>
+    Public Sub Transferencias_gravam_o_valor_em_moeda_estrangeira_com_decimais()
+        Dim Texto As String = Nothing
+        Directory.CreateDirectory(Path.Combine(Pasta(), "arqxml"))
+        Tela_Teste.Na_Filial("i91e_transferencias",
+            "CREATE TABLE CTA_LANCAMENTO_DIARIO_XML (Cd_Lancamento_Diario INT, St_Erro VARCHAR(20), Ds_Complemento VARCHAR(40), Dt_Lancamento VARCHAR(10), Cd_Plano_Conta INT," &
+            " Cd_Documento VARCHAR(10), Cd_Conta_Debito INT, Cd_Conta_Credito INT, Vl_Lancamento NUMERIC(12,2), Cd_Centro_Custo INT, Vl_Moeda_Estrangeira NUMERIC(12,2));" &
+            "INSERT INTO CTA_LANCAMENTO_DIARIO_XML VALUES (5, 'N', 'TRANSFERENCIA', '2026-12-01', 1, NULL, 10, 20, 100, 3, 1.5)",
+            AddressOf Tela_Teste.Sem_Dialeto,
+            Sub()
+                Call New Mivorio_Tributario().LctoCtb_Lancamentos_Diarios_Transferencias(5, False)
+                Texto = File.ReadAllText(Path.Combine(Pasta(), "arqxml", "FatoFinanceiro.xml"))
+            End Sub)
+        Assert.Contains("<Estrangeiro>1,50</Estrangeiro>", Texto)
+    End Sub
+
+    ''' <summary>
+    ''' The accounting entries of bank entry 5 are exported: a debit (type 2), then an entry of type 1. Each entry is
+    ''' sent with its own type, and the type-1 entry with no history of the debit before it.
+    ''' </summary>
+    <Fact>
+    Public Sub Lancamentos_diarios_gravam_o_tipo_e_o_historico_de_cada_lancamento()
+        Dim Texto As String = Nothing
+        Tela_Teste.Na_Filial("i91e_lancamentos_diarios",
+            "CREATE TABLE lcto_ctb (codigo_lancamento_lctobanco INT, Tipo_Lancamento INT, Historico VARCHAR(40), Data_Lancamento VARCHAR(10), Grupo_Movimento INT, Complemento VARCHAR(10)," &
+            " Conta_Debito INT, Conta_Credito INT, Numero_Nota INT, Complemento_Historico VARCHAR(40), Valor_Lancamento NUMERIC(12,2));" &
+            "INSERT INTO lcto_ctb VALUES (5, 2, 'TARIFA', '2026-12-01', 8, '', 10, 20, 1, '', 10), (5, 1, 'AJUSTE', '2026-12-01', 8, '', 10, 20, 2, '', 20)",
+            AddressOf Tela_Teste.Sem_Dialeto,
+            Sub()
+                Call New Mivorio_Tributario().LctoCtb_Lancamentos_Diarios(5, False)
+                Texto = File.ReadAllText(Path.Combine(Pasta(), "xml_lcto"))
+            End Sub)
+        Assert.Single(Text.RegularExpressions.Regex.Matches(Texto, "TARIFA"))
+        Assert.Contains("<Tipo_Lancamento>2</Tipo_Lancamento>", Texto)
+        Assert.Contains("<Tipo_Lancamento>1</Tipo_Lancamento>", Texto)
+    End Sub
+
+    ''' <summary>
+    ''' Customer 3, whose accounting link is account 11201 (reduced code 112), is exported: the account of the link
+    ''' is found and its reduced code sent.
+    ''' </summary>
+    <Fact>
+    Public Sub Conta_contabil_do_cliente_e_achada_pelo_codigo_da_conta()
+        Dim Texto As String = Nothing
+        Tela_Teste.Na_Filial("i91e_pessoa_conta",
+            "CREATE TABLE clientes_fornecedores (codigo INT, nome VARCHAR(40));" &
+            "INSERT INTO clientes_fornecedores VALUES (3, 'MERCADO CENTRAL');" &
+            "CREATE TABLE assoc_clientes (codigo_cliente INT, cod_contacontabil_plano_contas INT);" &
+            "INSERT INTO assoc_clientes VALUES (3, 11201);" &
+            "CREATE TABLE parametro_estoque (Codigo_Empresa INT, Usar_Alias_Plano_Contas BOOLEAN);" &
+            "INSERT INTO parametro_estoque VALUES (1, FALSE);" &
+            "CREATE TABLE plano_contas (Codigo_Conta VARCHAR(20), Codigo_Reduzido INT, codigo_empresa INT);" &
+            "INSERT INTO plano_contas VALUES ('11201', 112, 1)",
+            AddressOf Tela_Teste.Sem_Dialeto,
+            Sub()
+                Call New Mivorio_Tributario().Pessoa_Conta_Ctb(3, True, False)
+                Texto = File.ReadAllText(Path.Combine(Pasta(), "Xml_CtaCtb"))
+            End Sub)
+        Assert.Contains("<Cod_Conta_Contabil>112</Cod_Conta_Contabil>", Texto)
+    End Sub
+
+End Class
