@@ -22,6 +22,30 @@ Public Class Mivorio_Tributario_Exportacao_Tests
         "CREATE TABLE LANCAMENTO_FISCAL_SAIDA (Cd_Lancamento INT);"
 
     ''' <summary>
+    ''' The sales entry 10 is exported with its billing (Importa_Cobrancas), invoice 10 in three installments: the
+    ''' installments are sent numbered "10-1", "10-2" and "10-3".
+    ''' </summary>
+    <Fact>
+    Public Sub Faturamento_numera_as_duplicatas_da_cobranca_em_sequencia()
+        Dim Texto As String = Nothing
+        Tela_Teste.Na_Filial("i91e_faturamento_duplicatas",
+            "CREATE TABLE Empresa (Codigo INT, Importa_Lancamento_Fiscal_Saida BOOLEAN, Importa_Parceiro_Endereco BOOLEAN, Importa_Faturas BOOLEAN, Importa_Cobrancas BOOLEAN," &
+            " Importa_Itens_NFe BOOLEAN, Importa_Servicos BOOLEAN, Importa_Complementos BOOLEAN, Importa_Codigo_Barras BOOLEAN, Importa_Transportadora BOOLEAN);" &
+            "INSERT INTO Empresa VALUES (1, FALSE, FALSE, FALSE, TRUE, FALSE, FALSE, FALSE, FALSE, FALSE);" &
+            "CREATE TABLE LancamentoSaida (Cd_Lancamento INT);" &
+            "CREATE TABLE LancamentoSaida_Parcelas (Cd_Lancamento INT);" &
+            "CREATE TABLE LancamentoSaida_Cobrancas (Cd_Lancamento INT, Numero_Fatura_Cobranca VARCHAR(10), Vl_Fatura_Cobranca NUMERIC(12,2), Numero_Cobranca VARCHAR(10)," &
+            " Data_Vencimento DATE, Valor_Duplicata NUMERIC(12,2));" &
+            "INSERT INTO LancamentoSaida_Cobrancas VALUES (10, '10', 300, '10', '2026-12-10', 100), (10, '10', 300, '10', '2027-01-10', 100), (10, '10', 300, '10', '2027-02-10', 100)",
+            Function(Sql) Replace(Tela_Teste.Sem_Dialeto(Sql), " (NoLock)", ""),
+            Sub()
+                Call New Mivorio_Tributario().LctoFisSai_Faturamento(10, False)
+                Texto = File.ReadAllText(Path.Combine(Pasta(), "Lancamento_Fiscal_Saidas.xml"))
+            End Sub)
+        Assert.Equal({"10-1", "10-2", "10-3"}, Text.RegularExpressions.Regex.Matches(Texto, "<Duplicata><Numero>([^<]*)</Numero>").Cast(Of Text.RegularExpressions.Match)().Select(Function(m) m.Groups(1).Value).ToArray())
+    End Sub
+
+    ''' <summary>
     ''' The user exports an outgoing invoice while the company has no CADEMP row, is told so, and exports again: the
     ''' second export runs too and tells the same, as the first one released its file.
     ''' </summary>
