@@ -46,6 +46,38 @@ Public Class Mivorio_Tributario_Exportacao_Tests
     End Sub
 
     ''' <summary>
+    ''' The sales entry 10 is exported with its items (Importa_Itens_NFe), one item of 50.00 sold for 45.00 under a
+    ''' discount adjustment (Tipo_Ajuste 2): the item is sent with its discount of 5.00.
+    ''' </summary>
+    <Fact>
+    Public Sub Faturamento_envia_o_desconto_do_item_vendido_abaixo_do_valor()
+        Dim Texto As String = Nothing
+        Tela_Teste.Na_Filial("i91e_faturamento_desconto",
+            "CREATE TABLE Empresa (Codigo INT, Importa_Lancamento_Fiscal_Saida BOOLEAN, Importa_Parceiro_Endereco BOOLEAN, Importa_Faturas BOOLEAN, Importa_Cobrancas BOOLEAN," &
+            " Importa_Itens_NFe BOOLEAN, Importa_Servicos BOOLEAN, Importa_Complementos BOOLEAN, Importa_Codigo_Barras BOOLEAN, Importa_Transportadora BOOLEAN);" &
+            "INSERT INTO Empresa VALUES (1, FALSE, FALSE, FALSE, FALSE, TRUE, FALSE, FALSE, FALSE, FALSE);" &
+            "CREATE TABLE LancamentoSaida (Cd_Lancamento INT, Numero VARCHAR(10), Tipo_Nota INT, Valor_Total NUMERIC(12,2), Valor_Desconto NUMERIC(12,2), Vl_Frete NUMERIC(12,2)," &
+            " Data_Documento DATE, Situacao VARCHAR(1), Cd_Estabelecimento VARCHAR(5), Cd_Destino VARCHAR(5), Serie_Nota VARCHAR(3), Especie VARCHAR(5), Cd_Vendedor VARCHAR(5)," &
+            " Cd_Operacao VARCHAR(5), Cd_Cidade VARCHAR(7), Alterado VARCHAR(1), Cd_Nota_Referencia VARCHAR(5), Chave_Nota_Referencia VARCHAR(44), Chave_NFe VARCHAR(44)," &
+            " Vl_Seguro VARCHAR(5), Vl_Outras_Despesas_Nota VARCHAR(5), Vl_IPI VARCHAR(5), Vl_ICMS VARCHAR(5), Vl_ICMS_ST VARCHAR(5), Observacao VARCHAR(20), Msg_Nota_Fiscal VARCHAR(20)," &
+            " Tipo_Frete VARCHAR(1), Forma_Pagamento VARCHAR(1), Cd_Transportador VARCHAR(5));" &
+            "INSERT INTO LancamentoSaida VALUES (10, '345', 1, 45, 0, 0, '2026-12-01', 'A', '1', '1', '1', 'NFE', '1', '5102', '4106902', 'N', '', '', '', '0', '0', '0', '0', '0', NULL, NULL, '0', '0', '');" &
+            "CREATE TABLE LancamentoSaida_Parcelas (Cd_Lancamento INT);" &
+            "CREATE TABLE LancamentoSaida_Item (Cd_Lancamento INT, Sequencia INT, Valor_Original NUMERIC(12,2), Valor_Liquido NUMERIC(12,2), Tipo_Ajuste INT, Valor_Desconto NUMERIC(12,2)," &
+            " Vl_IPI NUMERIC(12,2), Cd_Estabelecimento VARCHAR(5), Cd_Emitente VARCHAR(5), Numero_Nota VARCHAR(10), Forma_Pagamento INT, Numero_Parcela VARCHAR(3), Numero_Duplicata VARCHAR(3)," &
+            " Cd_CFOP VARCHAR(5), Valor_Fatura VARCHAR(10), Qtde NUMERIC(12,4), Vl_Unitario NUMERIC(12,4), Vl_Base NUMERIC(12,2), Vl_Juros NUMERIC(12,2), Vl_Despesas NUMERIC(12,2)," &
+            " Vl_Frete NUMERIC(12,2), Aliquota_ICMS NUMERIC(12,2), Aliquota_IPI NUMERIC(12,2), Vl_Base_IPI NUMERIC(12,2), Vl_Seguro NUMERIC(12,2), Vl_ICMS NUMERIC(12,2)," &
+            " Vl_ICMS_ST NUMERIC(12,2), Cd_ST_ICMS VARCHAR(3), Cd_ST_IPI VARCHAR(3), X_Bonificacao BOOLEAN);" &
+            "INSERT INTO LancamentoSaida_Item VALUES (10, 1, 50, 45, 2, 0, 0, '1', '1', '345', 0, '1', '1', '5102', '45', 1, 50, 45, 0, 0, 0, 0, 0, 0, 0, 0, 0, '000', '50', FALSE)",
+            Function(Sql) Replace(Tela_Teste.Sem_Dialeto(Sql), " (NoLock)", ""),
+            Sub()
+                Call New Mivorio_Tributario().LctoFisSai_Faturamento(10, False)
+                Texto = File.ReadAllText(Path.Combine(Pasta(), "Lancamento_Fiscal_Saidas.xml"))
+            End Sub)
+        Assert.Matches("<Valor_Acrescimo_Item>0</Valor_Acrescimo_Item><Valor_Desconto_Item>5(\.0+)?</Valor_Desconto_Item>", Texto)
+    End Sub
+
+    ''' <summary>
     ''' The user exports an outgoing invoice while the company has no CADEMP row, is told so, and exports again: the
     ''' second export runs too and tells the same, as the first one released its file.
     ''' </summary>
