@@ -41,9 +41,10 @@ Public Class FuncoesGenericasEnderecoEntrega
     Public Function ValidarEnderecoEntrega(ByRef textBoxEnderecoEntrega As TextBox, ByRef labelEnderecoEntrega As Label, ByVal codigoCliente As Integer) As String
 
         ' An empty box or a code of 0 or less clears the description and the error mark.
-        If textBoxEnderecoEntrega.Text <> "" AndAlso Integer.Parse(textBoxEnderecoEntrega.Text) > 0 Then
+        Dim codigo As Integer
+        If textBoxEnderecoEntrega.Text <> "" AndAlso (Not Integer.TryParse(textBoxEnderecoEntrega.Text, codigo) OrElse codigo > 0) Then
 
-            labelEnderecoEntrega.Text = ObterDescricaoEnderecoEntrega(CLng(textBoxEnderecoEntrega.Text), codigoCliente)
+            labelEnderecoEntrega.Text = If(codigo > 0, ObterDescricaoEnderecoEntrega(codigo, codigoCliente), "")
 
             ' An unknown code leaves the label empty, so the box is cleared and marked with the
             ' error.
