@@ -19,8 +19,9 @@ Public Class FuncoesGenericasLocalRetirada
         ' The query is limited to this branch's pickup locations.
         Parametros.sqlPesquisa = String.Format("SELECT CD_ID, CD_ITEM, DS_ENDERECO_RETIRADA FROM TBL_FILIAIS_LOCAL_RETIRADA WHERE CD_FILIAL = {0}", codigoFilial)
 
-        Dim Pesquisa As New frmPesquisaPadraoPraticagem(Parametros, 0)
-        Pesquisa.ShowDialog()
+        Using Pesquisa As New frmPesquisaPadraoPraticagem(Parametros, 0)
+            Pesquisa.ShowDialog()
+        End Using
 
         If Codigo_Pesquisado > 0 Then
             Return ObterDescricaoLocalRetirada(Codigo_Pesquisado, codigoFilial)
