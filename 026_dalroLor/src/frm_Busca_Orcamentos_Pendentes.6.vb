@@ -87,7 +87,7 @@ Partial Public Class frm_Busca_Orcamentos_Pendentes
             For Each row As DataGridViewRow In dgv_Pesquisa.SelectedRows
                 Dim codigoOrcamento = row.Cells("CD_ORCAMENTO").Value
                 If IsNumeric(codigoOrcamento) Then
-                    If Not Verifica_Permissao_Desconto_Vendedor(codigoOrcamento, row.Cells("CD_FORMA_PAGAMENTO").Value, row.Cells("CD_VENDEDOR").Value, "Orcamento") Then
+                    If Not Verifica_Permissao_Desconto_Vendedor(codigoOrcamento, row.Cells("CD_FORMA_PAGAMENTO").Value, row.Cells("CD_VENDEDOR").Value, "Orçamento") Then
                         Gravar_Permissao_Desconto_Vendedor(codigoOrcamento, Variaveis.Cod_Usuario_Autorizou_Desconto, "Orcamento")
                     End If
                 End If
