@@ -15,6 +15,8 @@ Partial Public Module Funcoes
 
     Public Function Verifica_Produto_Controlado_Policia_Federal(ByVal Formulario As System.Windows.Forms.Form, ByVal txt_Cliente As Control, ByVal txt_NrQuantidade As Control, ByVal txt_OBS_Produto As Control, ByVal txt_DtEmissao As Control, ByVal txt_Produto As Control) As Boolean
         Dim Rst_Produto_Empresa As New ADODB.Recordset
+        Dim rst_Produto_Policia_Federal As ADODB.Recordset = Nothing
+        Dim rst_Produto_Grupo_Embarque As ADODB.Recordset = Nothing
         Dim XSQL As String = ""
         Verifica_Produto_Controlado_Policia_Federal = True
 
@@ -36,7 +38,7 @@ Partial Public Module Funcoes
                         dalroLor.frm_Principal.st_Status.Text = "Aguarde... Pesquisando Informações Polícia Federal - Produto Controlado."
                         System.Windows.Forms.Application.DoEvents()
 
-                        Dim rst_Produto_Policia_Federal As New ADODB.Recordset
+                        rst_Produto_Policia_Federal = New ADODB.Recordset
                         With rst_Produto_Policia_Federal
                             .ActiveConnection = ConexaoBd.CnBanco
                             .CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -76,7 +78,7 @@ Partial Public Module Funcoes
                                             Provider_Erro(frm_Principal.ErrorProvider, txt_Produto, "Data de Emissão da Nota Fiscal é Maior que a Data de Licença da Polícia Federal.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                                             If Not IsDBNull(.Fields("DT_LIBERA_VENDA_PF").Value) Then
                                                 If Not CDate(txt_DtEmissao.Text) > CDate(.Fields("DT_LIBERA_VENDA_PF").Value) Then
-                                                    Provider_Erro(frm_Principal.ErrorProvider, txt_Produto, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
+                                                    Provider_Erro(frm_Principal.ErrorProvider, txt_Produto, If(Verifica_Produto_Controlado_Policia_Federal, "", "Produto não Autorizado Polícia Federal - Verifique Cadastro do Cliente."), System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                                                 Else
                                                     Verifica_Produto_Controlado_Policia_Federal = False
                                                 End If
@@ -103,7 +105,7 @@ Partial Public Module Funcoes
                         dalroLor.frm_Principal.st_Status.Text = "Aguarde... Pesquisando Informações Sub-Grupo - Produto Controlado."
                         System.Windows.Forms.Application.DoEvents()
                         Dim XCODIGO_SUBGRUPO As String = Busca_Campo_Tabela(System.Reflection.MethodInfo.GetCurrentMethod().Name, Formulario.Name, "CD_SUBGRUPO", "TBL_MATERIAIS", "CD_MATERIAL = " & Literal_Codigo_Sql(txt_Produto.Text), "", "")
-                        Dim rst_Produto_Grupo_Embarque As New ADODB.Recordset
+                        rst_Produto_Grupo_Embarque = New ADODB.Recordset
                         With rst_Produto_Grupo_Embarque
                             .ActiveConnection = ConexaoBd.CnBanco
                             .CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -133,6 +135,10 @@ Partial Public Module Funcoes
             End With
             Rst_Produto_Empresa = Nothing
         Catch ex As System.Exception
+            Fechar_Recordset(rst_Produto_Grupo_Embarque)
+            Fechar_Recordset(rst_Produto_Policia_Federal)
+            Fechar_Recordset(Rst_Produto_Empresa)
+            Verifica_Produto_Controlado_Policia_Federal = False
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Formulario.Name, Nothing)
         End Try
 
@@ -229,6 +235,7 @@ Partial Public Module Funcoes
             End With
             Rst_Produto_Empresa = Nothing
         Catch ex As System.Exception
+            VerificaProdutoControladoExercito = False
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Formulario.Name, Nothing)
         End Try
     End Function
