@@ -509,10 +509,10 @@ Partial Public Module Funcoes
             End With
             MRR = Nothing
         Catch ex As Exception
-
+            Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name)
         End Try
 
-        ' Any error also ends here with an empty id and no message, unlike the other lookups.
+        ' Any error is reported and also ends here with an empty id.
         Return CodigoId
     End Function
 
