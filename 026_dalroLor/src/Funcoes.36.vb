@@ -128,6 +128,7 @@ Partial Public Module Funcoes
                                 Nr_Espessura_Produto = .Fields("NR_ESPESSURA").Value
                                 Nr_Indice_Produto = .Fields("NR_INDICE").Value
                             End If
+                            .Close()
                         End With
                     End If
 
