@@ -109,8 +109,7 @@ Partial Public Module Funcoes
             CnBanco.Execute("INSERT INTO DBO.TMP_NFE_DANFE_MENSAGENS_PADRAO(CD_USUARIO,         CD_LANCAMENTO, DS_MENSAGEM) " &
                         "SELECT 				                    " & Codigo_Usuario & ", CD_LANCAMENTO, DS_MENSAGEM FROM DBO.TBL_NOTAS_FATURAMENTO_MENSAGENS WHERE (CD_LANCAMENTO =" & codigoLancamento & ")")
         Catch ex As Exception
-            ' Any failure only shows a message, and the caller gets no exception.
-            MsgBox("Ocorreu uma falha ao gerar os dados da danfe.", MsgBoxStyle.Information, "Atenção")
+            Throw
         End Try
     End Sub
 
