@@ -113,7 +113,7 @@ Partial Public Class frm_Rel_Fiscal
                         e.Cancel = True
                     Else
                         ' A null DS_ENTIDADE is shown as an empty description.
-                        lbl_Transportador.Text = Convert.ToString(.Fields.Item("DS_ENTIDADE").Value)
+                        lbl_Transportador.Text = Texto_Campo(RecordAux, "DS_ENTIDADE")
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Transportador, "", ErrorIconAlignment.MiddleLeft)
                     End If
 
@@ -216,7 +216,7 @@ Partial Public Class frm_Rel_Fiscal
                         Provider_Erro(frm_Principal.ErrorProvider, ed_Filial, "Nenhum Registro com este Código", ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
                     Else
-                        lbl_Filial.Text = Convert.ToString(.Fields.Item("DS_FILIAL").Value)
+                        lbl_Filial.Text = Texto_Campo(RecordAux, "DS_FILIAL")
                         Provider_Erro(frm_Principal.ErrorProvider, ed_Filial, "", ErrorIconAlignment.MiddleLeft)
                     End If
 
@@ -327,7 +327,7 @@ Partial Public Class frm_Rel_Fiscal
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Vendedor, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
                     Else
-                        lbl_Vendedor.Text = Convert.ToString(.Fields.Item("DS_ENTIDADE").Value)
+                        lbl_Vendedor.Text = Texto_Campo(RecordAux, "DS_ENTIDADE")
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Vendedor, "", ErrorIconAlignment.MiddleLeft)
                     End If
 
@@ -443,7 +443,7 @@ Partial Public Class frm_Rel_Fiscal
                         Provider_Erro(frm_Principal.ErrorProvider, txt_TipoDoc, "Nenhum Registro com este Código", ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
                     Else
-                        lbl_TipoDoc.Text = Convert.ToString(.Fields.Item("DS_TIPODOCUMENTO").Value)
+                        lbl_TipoDoc.Text = Texto_Campo(RecordAux, "DS_TIPODOCUMENTO")
                         Provider_Erro(frm_Principal.ErrorProvider, txt_TipoDoc, "", ErrorIconAlignment.MiddleLeft)
                     End If
 
@@ -557,7 +557,7 @@ Partial Public Class frm_Rel_Fiscal
                         Provider_Erro(frm_Principal.ErrorProvider, txt_CME, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
                     Else
-                        lbl_CME.Text = Convert.ToString(.Fields.Item("DS_CME").Value)
+                        lbl_CME.Text = Texto_Campo(RecordAux, "DS_CME")
                         Provider_Erro(frm_Principal.ErrorProvider, txt_CME, "", ErrorIconAlignment.MiddleLeft)
                     End If
 
@@ -673,7 +673,7 @@ Partial Public Class frm_Rel_Fiscal
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Produto, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
                     Else
-                        lbl_Produto.Text = Convert.ToString(.Fields.Item("DS_MATERIAL").Value)
+                        lbl_Produto.Text = Texto_Campo(RecordAux, "DS_MATERIAL")
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Produto, "", ErrorIconAlignment.MiddleLeft)
                     End If
 

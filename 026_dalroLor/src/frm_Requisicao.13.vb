@@ -40,7 +40,7 @@ Partial Public Class frm_Requisicao
                         e.Cancel = True
                     Else
                         ' A NULL description is shown as empty text.
-                        Me.lbl_Vendedor.Text = .Fields("DS_ENTIDADE").Value & ""
+                        Me.lbl_Vendedor.Text = Texto_Campo(Rst, "DS_ENTIDADE")
                         Call Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Vendedor, "", ErrorIconAlignment.MiddleLeft)
                     End If
                     .Close()
@@ -118,7 +118,7 @@ Partial Public Class frm_Requisicao
                         Call Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Ordem_Producao, "Nenhum Registro com este Código", ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
                     Else
-                        Me.lbl_Ordem_Producao.Text = .Fields("DS_ENTIDADE").Value & ""
+                        Me.lbl_Ordem_Producao.Text = Texto_Campo(Rst, "DS_ENTIDADE")
                         Call Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Ordem_Producao, "", ErrorIconAlignment.MiddleLeft)
                     End If
                     .Close()
@@ -192,7 +192,7 @@ Partial Public Class frm_Requisicao
                     If .RecordCount = 0 Then
                         Call Provider_Erro(frm_Principal.ErrorProvider, Me.ed_Status, "Nenhum Status com este Código", ErrorIconAlignment.MiddleLeft)
                     Else
-                        Me.lbl_Status.Text = .Fields("DS_STATUS").Value & ""
+                        Me.lbl_Status.Text = Texto_Campo(Rst, "DS_STATUS")
                         Call Provider_Erro(frm_Principal.ErrorProvider, Me.ed_Status, "", ErrorIconAlignment.MiddleLeft)
                     End If
                     .Close()
@@ -254,7 +254,7 @@ Partial Public Class frm_Requisicao
                         Call Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Conta_Gerencial, "Nenhum Registro com este Código", ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
                     Else
-                        Me.lbl_Conta_Gerencial.Text = .Fields("DS_CONTA_GERENCIAL").Value & ""
+                        Me.lbl_Conta_Gerencial.Text = Texto_Campo(Rst, "DS_CONTA_GERENCIAL")
                         Call Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Conta_Gerencial, "", ErrorIconAlignment.MiddleLeft)
                     End If
                     .Close()
@@ -324,7 +324,7 @@ Partial Public Class frm_Requisicao
                         e.Cancel = True
                     ElseIf Permite_Utilizar_OS(CInt(.Fields("CD_STATUS").Value)) Then
                         'Mostra o nome do cliente
-                        Me.lbl_Ordem_Servico.Text = .Fields("DS_CLIENTE").Value & ""
+                        Me.lbl_Ordem_Servico.Text = Texto_Campo(Rst, "DS_CLIENTE")
                         Call Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Ordem_Servico, "", ErrorIconAlignment.MiddleLeft)
                         Me.txt_Cliente.Text = .Fields("CD_CLIENTE").Value
                         ' The same CancelEventArgs is passed on, so if client validation sets
@@ -429,7 +429,7 @@ Partial Public Class frm_Requisicao
                     ' CD_ORIGEM is the literal 0 in the query, so Tag is always 0 after a pedido
                     ' is found.
                     Me.Tag = Rst.Fields("CD_ORIGEM").Value
-                    Me.lbl_Pedido.Text = Rst.Fields("DS_CLIENTE").Value & ""
+                    Me.lbl_Pedido.Text = Texto_Campo(Rst, "DS_CLIENTE")
                     Call Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Pedido, "", ErrorIconAlignment.MiddleLeft)
                 End If
                 Rst.Close()
