@@ -14,40 +14,36 @@ Partial Public Module Funcoes
 #End Region
 
     Public Function Busca_MaxItem(ByVal Campo As String, ByVal Tabela As String, Optional ByVal Filtro As String = "") As Long
-        Try
-            If Len(Tabela) = 0 Then
-                Busca_MaxItem = 0
-                Exit Function
-            End If
+        ' The caller reports an error and stops, so it writes no record with key 0.
+        If Len(Tabela) = 0 Then
+            Busca_MaxItem = 0
+            Exit Function
+        End If
 
-            Dim rs As New ADODB.Recordset
-            Dim Seek_SQL As String = ""
+        Dim rs As New ADODB.Recordset
+        Dim Seek_SQL As String = ""
 
-            With rs
-                .ActiveConnection = CnBanco
-                .CursorLocation = ADODB.CursorLocationEnum.adUseClient
-            End With
+        With rs
+            .ActiveConnection = CnBanco
+            .CursorLocation = ADODB.CursorLocationEnum.adUseClient
+        End With
 
-            If Trim(Filtro) <> "" Then
-                Seek_SQL = "Select ISNULL(MAX(" & Campo & "),0) As MAX FROM " & Tabela & " WHERE " & Filtro
-            Else
-                Seek_SQL = "Select ISNULL(MAX(" & Campo & "),0) As MAX FROM " & Tabela
-            End If
+        If Trim(Filtro) <> "" Then
+            Seek_SQL = "Select ISNULL(MAX(" & Campo & "),0) As MAX FROM " & Tabela & " WHERE " & Filtro
+        Else
+            Seek_SQL = "Select ISNULL(MAX(" & Campo & "),0) As MAX FROM " & Tabela
+        End If
 
-            Abrir_RecordSet(MethodBase.GetCurrentMethod().Name, "", 0, rs, Seek_SQL)
-            Seek_SQL = String.Empty
+        Abrir_RecordSet(MethodBase.GetCurrentMethod().Name, "", 0, rs, Seek_SQL)
+        Seek_SQL = String.Empty
 
-            Dim newID As Long = rs.Fields("MAX").Value + 1
+        Dim newID As Long = rs.Fields("MAX").Value + 1
 
-            rs.Close()
-            rs = Nothing
+        rs.Close()
+        rs = Nothing
 
-            Busca_MaxItem = newID
+        Busca_MaxItem = newID
 
-        Catch EX As Exception
-            ' The caller reports the error and stops, so it writes no record with key 0.
-            Throw
-        End Try
     End Function
 
     Public Function Busca_RecordCount(Tabela As String, Filtro As String) As Boolean

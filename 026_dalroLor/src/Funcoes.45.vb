@@ -16,44 +16,40 @@ Imports Mivorio.Empresarial.UI.Comum
 Partial Public Module Funcoes
 #Region "Importação DANFE"
     Public Sub GerarDadosDanfeOutrasNotas(codigoLancamento As String, Optional limparTabelas As Boolean = True)
-        Try
-            If limparTabelas Then
-                CnBanco.Execute("DELETE FROM DBO.TMP_NFE_DANFE WHERE (CD_USUARIO = " & Codigo_Usuario & ")")
-                CnBanco.Execute("DELETE FROM DBO.TMP_NFE_DANFE_PRODUTOS_SERVICOS WHERE (CD_USUARIO = " & Codigo_Usuario & ")")
-                CnBanco.Execute("DELETE FROM DBO.TMP_NFE_DANFE_PARCELAS WHERE (CD_USUARIO = " & Codigo_Usuario & ")")
-                CnBanco.Execute("DELETE FROM DBO.TMP_NFE_DANFE_DEPENDENTES WHERE (CD_USUARIO = " & Codigo_Usuario & ")")
-                CnBanco.Execute("DELETE FROM DBO.TMP_NFE_DANFE_MENSAGENS_PADRAO WHERE (CD_USUARIO = " & Codigo_Usuario & ")")
-            End If
+        If limparTabelas Then
+            CnBanco.Execute("DELETE FROM DBO.TMP_NFE_DANFE WHERE (CD_USUARIO = " & Codigo_Usuario & ")")
+            CnBanco.Execute("DELETE FROM DBO.TMP_NFE_DANFE_PRODUTOS_SERVICOS WHERE (CD_USUARIO = " & Codigo_Usuario & ")")
+            CnBanco.Execute("DELETE FROM DBO.TMP_NFE_DANFE_PARCELAS WHERE (CD_USUARIO = " & Codigo_Usuario & ")")
+            CnBanco.Execute("DELETE FROM DBO.TMP_NFE_DANFE_DEPENDENTES WHERE (CD_USUARIO = " & Codigo_Usuario & ")")
+            CnBanco.Execute("DELETE FROM DBO.TMP_NFE_DANFE_MENSAGENS_PADRAO WHERE (CD_USUARIO = " & Codigo_Usuario & ")")
+        End If
 
-            Dim CodigoNumeroDocumento As String = retornarValorConsulta(Of String)(String.Format("SELECT NR_DOCUMENTO FROM TBL_NOTAS_EMITIDAS WHERE CD_LANCAMENTO = {0}", codigoLancamento), Nothing, False)
+        Dim CodigoNumeroDocumento As String = retornarValorConsulta(Of String)(String.Format("SELECT NR_DOCUMENTO FROM TBL_NOTAS_EMITIDAS WHERE CD_LANCAMENTO = {0}", codigoLancamento), Nothing, False)
 
-            Dim enderecoEntregaEmbalagem As String = ""
+        Dim enderecoEntregaEmbalagem As String = ""
 
-            If retornarValorConsulta(Of Integer)(String.Format("SELECT COUNT(*) FROM SRE_NFE_OUTRAS_NOTAS_DANFE_PRODUTOS WHERE CD_LANCAMENTO = {0} AND X_AGROTOXICO = 1", codigoLancamento), 0, False) > 0 Then
-                enderecoEntregaEmbalagem = retornarValorConsulta(Of String)(String.Format("SELECT DS_ENDERECO_ENTREGA_EMBALAGEM FROM TBL_EMPRESAS_FILIAIS_DADOS_ADICIONAIS WHERE CD_EMPRESA = {0} And CD_FILIAL = {1}", Codigo_Empresa, Codigo_Filial), Nothing, False)
-            End If
+        If retornarValorConsulta(Of Integer)(String.Format("SELECT COUNT(*) FROM SRE_NFE_OUTRAS_NOTAS_DANFE_PRODUTOS WHERE CD_LANCAMENTO = {0} AND X_AGROTOXICO = 1", codigoLancamento), 0, False) > 0 Then
+            enderecoEntregaEmbalagem = retornarValorConsulta(Of String)(String.Format("SELECT DS_ENDERECO_ENTREGA_EMBALAGEM FROM TBL_EMPRESAS_FILIAIS_DADOS_ADICIONAIS WHERE CD_EMPRESA = {0} And CD_FILIAL = {1}", Codigo_Empresa, Codigo_Filial), Nothing, False)
+        End If
 
-            CnBanco.Execute(RetornarPesquisaDanfeOutrasNotas(codigoLancamento))
+        CnBanco.Execute(RetornarPesquisaDanfeOutrasNotas(codigoLancamento))
 
-            Dim contador As Long = 0, empresaProdutoContador As Long = 0
+        Dim contador As Long = 0, empresaProdutoContador As Long = 0
 
-            empresaProdutoContador = Busca_Campo_Tabela(Reflection.MethodBase.GetCurrentMethod().Name, "", "CD_EMPRESA", "SEL_NFE_OUTRAS_NOTAS_CABECALHO", "CD_NOTA = " + codigoLancamento, "", "")
-            contador = Busca_Campo_Tabela(Reflection.MethodBase.GetCurrentMethod().Name, "", "NR_CODIGO_PRODUTO_NFE", "TBL_EMPRESAS", "CD_EMPRESA = " & empresaProdutoContador, "", "")
+        empresaProdutoContador = Busca_Campo_Tabela(Reflection.MethodBase.GetCurrentMethod().Name, "", "CD_EMPRESA", "SEL_NFE_OUTRAS_NOTAS_CABECALHO", "CD_NOTA = " + codigoLancamento, "", "")
+        contador = Busca_Campo_Tabela(Reflection.MethodBase.GetCurrentMethod().Name, "", "NR_CODIGO_PRODUTO_NFE", "TBL_EMPRESAS", "CD_EMPRESA = " & empresaProdutoContador, "", "")
 
-            '  DANFE_PRODUTOS_SERVICOS
-            CnBanco.Execute("INSERT INTO DBO.TMP_NFE_DANFE_PRODUTOS_SERVICOS(CD_USUARIO,         CD_LANCAMENTO, CD_MATERIAL, CD_IDENTIFICACAO,     NR_CODIGO_PRODUTO_NFE, CD_CME, CD_NCM,      DS_ENDERECO_ENTREGA_EMBALAGEM,      DS_SITTRIBUTARIA, DS_CFOP, DS_NATUREZA, DS_MATERIAL,                    DS_UNIDADE, DS_INFO_ADICIONAL_NFE, NR_QUANTIDADE, VL_UNITARIO, VL_ROYALTIE, AL_ROYALTIE, VL_TOTAL, VL_BASE_ICMS, VL_ICMS, VL_IPI, AL_ICMS, AL_IPI, VL_DESCONTO_ITEM,                       VL_BASE_ICMS_SUBST, Vl_ICMS_SUBST) SELECT " & Codigo_Usuario & ", CD_LANCAMENTO, CD_MATERIAL, CD_IDENTIFICACAO, " & contador & ", CD_CME, CD_NCM, '" & Replace(enderecoEntregaEmbalagem, "'", "''") & "', DS_SITTRIBUTARIA, DS_CFOP, DS_NATUREZA, SUBSTRING(DS_MATERIAL, 1, 120), DS_UNIDADE, DS_INFO_ADICIONAL_NFE, NR_QUANTIDADE, VL_UNITARIO, VL_ROYALTIE, AL_ROYALTIE, VL_TOTAL, VL_BASE_ICMS, VL_ICMS, VL_IPI, AL_ICMS, AL_IPI, (VL_DESCONTO_ITEM + VL_DESCONTO_RATEADO), VL_BASE_ICMS_SUBST, Vl_ICMS_SUBST FROM SRE_NFE_OUTRAS_NOTAS_DANFE_PRODUTOS WHERE (CD_LANCAMENTO = " + codigoLancamento + ")")
+        '  DANFE_PRODUTOS_SERVICOS
+        CnBanco.Execute("INSERT INTO DBO.TMP_NFE_DANFE_PRODUTOS_SERVICOS(CD_USUARIO,         CD_LANCAMENTO, CD_MATERIAL, CD_IDENTIFICACAO,     NR_CODIGO_PRODUTO_NFE, CD_CME, CD_NCM,      DS_ENDERECO_ENTREGA_EMBALAGEM,      DS_SITTRIBUTARIA, DS_CFOP, DS_NATUREZA, DS_MATERIAL,                    DS_UNIDADE, DS_INFO_ADICIONAL_NFE, NR_QUANTIDADE, VL_UNITARIO, VL_ROYALTIE, AL_ROYALTIE, VL_TOTAL, VL_BASE_ICMS, VL_ICMS, VL_IPI, AL_ICMS, AL_IPI, VL_DESCONTO_ITEM,                       VL_BASE_ICMS_SUBST, Vl_ICMS_SUBST) SELECT " & Codigo_Usuario & ", CD_LANCAMENTO, CD_MATERIAL, CD_IDENTIFICACAO, " & contador & ", CD_CME, CD_NCM, '" & Replace(enderecoEntregaEmbalagem, "'", "''") & "', DS_SITTRIBUTARIA, DS_CFOP, DS_NATUREZA, SUBSTRING(DS_MATERIAL, 1, 120), DS_UNIDADE, DS_INFO_ADICIONAL_NFE, NR_QUANTIDADE, VL_UNITARIO, VL_ROYALTIE, AL_ROYALTIE, VL_TOTAL, VL_BASE_ICMS, VL_ICMS, VL_IPI, AL_ICMS, AL_IPI, (VL_DESCONTO_ITEM + VL_DESCONTO_RATEADO), VL_BASE_ICMS_SUBST, Vl_ICMS_SUBST FROM SRE_NFE_OUTRAS_NOTAS_DANFE_PRODUTOS WHERE (CD_LANCAMENTO = " + codigoLancamento + ")")
 
-            'DANFE_PARCELAS
-            CnBanco.Execute("INSERT INTO DBO.TMP_NFE_DANFE_PARCELAS(CD_LANCAMENTO, CD_USUARIO,             VL_PARCELA, NR_PARCELA, DT_VENCIMENTO, NR_PARCELAS,     NR_DOCUMENTO) SELECT 				                CD_NOTA,       " & Codigo_Usuario & ", VL_PARCELA, NR_PARCELA, DT_VENCIMENTO, NR_PARCELAS, " & IIf(Trim(CodigoNumeroDocumento) = "", "0", CodigoNumeroDocumento) & " FROM DBO.SEL_NOTAS_EMITIDAS_PARCELAS WHERE (CD_NOTA =" & codigoLancamento & ") AND (X_DETALHAR_PARCELAS_XML_NFE = 1)")
+        'DANFE_PARCELAS
+        CnBanco.Execute("INSERT INTO DBO.TMP_NFE_DANFE_PARCELAS(CD_LANCAMENTO, CD_USUARIO,             VL_PARCELA, NR_PARCELA, DT_VENCIMENTO, NR_PARCELAS,     NR_DOCUMENTO) SELECT 				                CD_NOTA,       " & Codigo_Usuario & ", VL_PARCELA, NR_PARCELA, DT_VENCIMENTO, NR_PARCELAS, " & IIf(Trim(CodigoNumeroDocumento) = "", "0", CodigoNumeroDocumento) & " FROM DBO.SEL_NOTAS_EMITIDAS_PARCELAS WHERE (CD_NOTA =" & codigoLancamento & ") AND (X_DETALHAR_PARCELAS_XML_NFE = 1)")
 
-            'DANFE_DEPENDENTES
-            CnBanco.Execute("INSERT INTO DBO.TMP_NFE_DANFE_DEPENDENTES(CD_LANCAMENTO,     CD_USUARIO,         DS_NOME, NR_CPF, DT_NASCIMENTO, CD_ENTIDADE) SELECT 				                   CD_NOTA,       " & Codigo_Usuario & ", DS_NOME, NR_CPF, DT_NASCIMENTO, CD_ENTIDADE FROM DBO.SEL_NFE_OUTRAS_NOTAS_DEPENDENTES WHERE (CD_NOTA =" & codigoLancamento & ")")
+        'DANFE_DEPENDENTES
+        CnBanco.Execute("INSERT INTO DBO.TMP_NFE_DANFE_DEPENDENTES(CD_LANCAMENTO,     CD_USUARIO,         DS_NOME, NR_CPF, DT_NASCIMENTO, CD_ENTIDADE) SELECT 				                   CD_NOTA,       " & Codigo_Usuario & ", DS_NOME, NR_CPF, DT_NASCIMENTO, CD_ENTIDADE FROM DBO.SEL_NFE_OUTRAS_NOTAS_DEPENDENTES WHERE (CD_NOTA =" & codigoLancamento & ")")
 
-            'DANFE_MENSAGENS_PADRAO
-            CnBanco.Execute("INSERT INTO DBO.TMP_NFE_DANFE_MENSAGENS_PADRAO(CD_USUARIO, CD_LANCAMENTO, DS_MENSAGEM) SELECT 				                    " & Codigo_Usuario & ", CD_NOTA,       DS_MENSAGEM FROM DBO.TBL_NOTAS_EMITIDAS_MENSAGENS WHERE (CD_NOTA = " & codigoLancamento & ")")
-        Catch ex As Exception
-            Throw
-        End Try
+        'DANFE_MENSAGENS_PADRAO
+        CnBanco.Execute("INSERT INTO DBO.TMP_NFE_DANFE_MENSAGENS_PADRAO(CD_USUARIO, CD_LANCAMENTO, DS_MENSAGEM) SELECT 				                    " & Codigo_Usuario & ", CD_NOTA,       DS_MENSAGEM FROM DBO.TBL_NOTAS_EMITIDAS_MENSAGENS WHERE (CD_NOTA = " & codigoLancamento & ")")
     End Sub
 
     Private Function ObterSqlNfeFaturamentoDanfeProduto(codigoLancamento As String, codigoProduto As String, descricaoEnderecoEntregaEmbalagem As String, empresaDoSimples As Integer) As String
