@@ -89,8 +89,8 @@ Partial Module Procedures
 
             ' The text is wrapped in single quotes so Crystal reads it as a string literal. The
             ' report must define Nome_Empresa and Titulo_Relatorio, or Item throws.
-            Cryrpt.DataDefinition.FormulaFields.Item("Nome_Empresa").Text = "'" & frm_Principal.st_Empresa.Text.Replace("'", "''") & "'"
-            Cryrpt.DataDefinition.FormulaFields.Item("Titulo_Relatorio").Text = "'" & Ds_Titulo_Relatorio.Replace("'", "''") & "'"
+            Cryrpt.DataDefinition.FormulaFields.Item("Nome_Empresa").Text = Literal_Sql_Texto(frm_Principal.st_Empresa.Text)
+            Cryrpt.DataDefinition.FormulaFields.Item("Titulo_Relatorio").Text = Literal_Sql_Texto(Ds_Titulo_Relatorio)
 
             'CONECTA COM AS TABELAS FISICAS DO BANCO
             Dim dbTables As Database

@@ -204,8 +204,8 @@ Partial Module Procedures
             ' Formula field text is Crystal formula syntax, so string values are wrapped in single
             ' quotes. A company shown as ACME becomes the formula 'ACME'. Every layout opened here
             ' must define Nome_Empresa and Titulo_Relatorio.
-            CrystalReportDocument.DataDefinition.FormulaFields.Item("Nome_Empresa").Text = "'" + Replace(frm_Principal.st_Empresa.Text, "'", "''") + "'"
-            CrystalReportDocument.DataDefinition.FormulaFields.Item("Titulo_Relatorio").Text = "'" + Replace(Ds_Titulo_Relatorio, "'", "''") + "'"
+            CrystalReportDocument.DataDefinition.FormulaFields.Item("Nome_Empresa").Text = Literal_Sql_Texto(frm_Principal.st_Empresa.Text)
+            CrystalReportDocument.DataDefinition.FormulaFields.Item("Titulo_Relatorio").Text = Literal_Sql_Texto(Ds_Titulo_Relatorio)
 
             Dim Tabela As Table
             Dim TabelaInfoLogon As TableLogOnInfo
