@@ -369,7 +369,6 @@ Partial Public Module Procedures
                     ' zero-byte file gives an empty array.
                     ReDim arquivoFisico(fsPDF.Length - 1)
                     fsPDF.Read(arquivoFisico, 0, arquivoFisico.Length)
-                    fsPDF.Close()
                     End Using
 
                     ' Only the current row, the first one matched by Filtro, receives the PDF.
