@@ -204,10 +204,6 @@ Partial Public Module Funcoes
                         End If
 
                     End If
-
-                    Fechar_Recordset(rsPedido_Cab)
-                    rsPedido_Cab = Nothing
-                    rsPedido_Item = Nothing
                 End With
             End If
 
