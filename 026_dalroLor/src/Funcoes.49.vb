@@ -133,10 +133,8 @@ Partial Public Module Funcoes
         Catch ex As Exception
             Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name)
         Finally
-            If rsAdoGravar.State <> ADODB.ObjectStateEnum.adStateClosed Then
-                If rsAdoGravar.EditMode <> ADODB.EditModeEnum.adEditNone Then rsAdoGravar.CancelUpdate()
-                rsAdoGravar.Close()
-            End If
+            If rsAdoGravar.State <> ADODB.ObjectStateEnum.adStateClosed AndAlso rsAdoGravar.EditMode <> ADODB.EditModeEnum.adEditNone Then rsAdoGravar.CancelUpdate()
+            Fechar_Recordset(rsAdoGravar)
         End Try
 
     End Sub
