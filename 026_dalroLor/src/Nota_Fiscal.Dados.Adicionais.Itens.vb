@@ -564,8 +564,6 @@ Public Class frm_NotaFiscal_Entrada_Itens_Dados_Adicionais
 
             End With
 
-            Call Loading_Fim(0)
-
             frm_Principal.st_Status.Text = "Gravação Concluída com Sucesso."
 
             ' Reloading overwrites the screen with the stored values, so anything the provider
