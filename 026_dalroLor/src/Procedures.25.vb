@@ -370,9 +370,9 @@ Partial Public Module Procedures
                 Dim ModeloNota As String = ""
                 If Ln_Arquivo.Contains("<mod>") Then ModeloNota = Mid(Ln_Arquivo, Ln_Arquivo.IndexOf("<mod>") + 6, 2)
 
-                If Trim(Ln_Arquivo) <> "" And ModeloNota <> "62" Then
+                If Trim(Ln_Arquivo) <> "" AndAlso Not System.IO.Directory.Exists(My.Application.Info.DirectoryPath & "\NFe\Distribuicao") Then System.IO.Directory.CreateDirectory(My.Application.Info.DirectoryPath & "\NFe\Distribuicao")
 
-                    If Not System.IO.Directory.Exists(My.Application.Info.DirectoryPath & "\NFe\Distribuicao") Then System.IO.Directory.CreateDirectory(My.Application.Info.DirectoryPath & "\NFe\Distribuicao")
+                If Trim(Ln_Arquivo) <> "" And ModeloNota <> "62" Then
 
                     dalroLor.frm_Principal.st_Status.Text = "Aguarde... Gerando XML Distribuição."
                     Application.DoEvents()
@@ -450,8 +450,6 @@ Partial Public Module Procedures
                     ms.Close()
 
                 ElseIf Trim(Ln_Arquivo) <> "" Then
-
-                    If Not System.IO.Directory.Exists(My.Application.Info.DirectoryPath & "\NFe\Distribuicao") Then System.IO.Directory.CreateDirectory(My.Application.Info.DirectoryPath & "\NFe\Distribuicao")
 
                     Select Case frm_Chamou
                         Case "frm_NFe_Gerenciamento_Faturamento", "frm_NFe_Gerenciamento_Outras"
