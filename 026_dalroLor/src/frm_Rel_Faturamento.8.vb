@@ -235,19 +235,13 @@ Partial Public Class frm_Rel_Faturamento
                     frm_Principal.st_Status.Text = "Aguarde... Gerando Dados Produtos."
                     Application.DoEvents()
 
-                    For Each tabela As String In New String() {
-                        "SRE_REL_PEDIDOS",
-                        "SRE_REL_PEDIDOS_SERVICOS"
-                    }
-                        If tabela = "SRE_REL_PEDIDOS" AndAlso Not (Trim(txt_Servico.Text) = "" Or Trim(txt_Produto.Text) <> "" Or cmb_Data_Filtrar.SelectedIndex = 3) Then Continue For
-                        If tabela = "SRE_REL_PEDIDOS_SERVICOS" AndAlso Not (Trim(txt_Servico.Text) <> "" Or (Trim(txt_Produto.Text) = "" AndAlso cmb_Data_Filtrar.SelectedIndex <> 3)) Then Continue For
-                        ConexaoBd.CnBanco.Execute(RetornarSqlFiltroMultiplasFormasPagamentoFaturamento(cmb_Layout.Text,
-                                                                                                       ObterSqlInserirPedido(),
-                                                                                                       If(tabela = "SRE_REL_PEDIDOS", ObterSqlConsultaPedidoItem(SqlWhereItem), ObterSqlConsultaPedidoServico(SqlWhereServico)),
-                                                                                                       tabela,
-                                                                                                       "TBL_PEDIDOS_FORMAS_PAGAMENTO",
-                                                                                                       "CD_PEDIDO"))
-                    Next
+                    If Trim(txt_Servico.Text) = "" Or Trim(txt_Produto.Text) <> "" Or cmb_Data_Filtrar.SelectedIndex = 3 Then
+                        ConexaoBd.CnBanco.Execute(RetornarSqlFiltroMultiplasFormasPagamentoFaturamento(cmb_Layout.Text, ObterSqlInserirPedido(), ObterSqlConsultaPedidoItem(SqlWhereItem), "SRE_REL_PEDIDOS", "TBL_PEDIDOS_FORMAS_PAGAMENTO", "CD_PEDIDO"))
+                    End If
+
+                    If Trim(txt_Servico.Text) <> "" Or (Trim(txt_Produto.Text) = "" AndAlso cmb_Data_Filtrar.SelectedIndex <> 3) Then
+                        ConexaoBd.CnBanco.Execute(RetornarSqlFiltroMultiplasFormasPagamentoFaturamento(cmb_Layout.Text, ObterSqlInserirPedido(), ObterSqlConsultaPedidoServico(SqlWhereServico), "SRE_REL_PEDIDOS_SERVICOS", "TBL_PEDIDOS_FORMAS_PAGAMENTO", "CD_PEDIDO"))
+                    End If
 
             End Select
 
