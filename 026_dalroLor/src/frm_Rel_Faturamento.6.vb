@@ -139,10 +139,10 @@ Partial Public Class frm_Rel_Faturamento
             End If
 
             If Trim(txt_Marca_Equipamento.Text) <> "" Then
-                Call Codigos_Filtro(txt_Marca_Equipamento.Text)
+                Dim Marcas_Equipamento As String = Replace(Codigos_Filtro(txt_Marca_Equipamento.Text), ";", ",")
                 ' Matches orders whose own brand or any of whose equipment brands is one of the codes.
-                StrFiltroDataLancamento += " AND (CD_ORDEM IN (SELECT CD_ORDEM FROM TBL_ORDEM_SERVICO WHERE CD_MARCA IN (" & Replace(txt_Marca_Equipamento.Text, ";", ",") & ") UNION SELECT CD_ORDEM FROM TBL_ORDEM_SERVICO_EQUIPAMENTOS WHERE CD_MARCA IN (" & Replace(txt_Marca_Equipamento.Text, ";", ",") & ")))"
-                StrFiltroDataLancamentoServico += " AND (CD_ORDEM IN (SELECT CD_ORDEM FROM TBL_ORDEM_SERVICO WHERE CD_MARCA IN (" & Replace(txt_Marca_Equipamento.Text, ";", ",") & ") UNION SELECT CD_ORDEM FROM TBL_ORDEM_SERVICO_EQUIPAMENTOS WHERE CD_MARCA IN (" & Replace(txt_Marca_Equipamento.Text, ";", ",") & ")))"
+                StrFiltroDataLancamento += " AND (CD_ORDEM IN (SELECT CD_ORDEM FROM TBL_ORDEM_SERVICO WHERE CD_MARCA IN (" & Marcas_Equipamento & ") UNION SELECT CD_ORDEM FROM TBL_ORDEM_SERVICO_EQUIPAMENTOS WHERE CD_MARCA IN (" & Marcas_Equipamento & ")))"
+                StrFiltroDataLancamentoServico += " AND (CD_ORDEM IN (SELECT CD_ORDEM FROM TBL_ORDEM_SERVICO WHERE CD_MARCA IN (" & Marcas_Equipamento & ") UNION SELECT CD_ORDEM FROM TBL_ORDEM_SERVICO_EQUIPAMENTOS WHERE CD_MARCA IN (" & Marcas_Equipamento & ")))"
             End If
 
 
