@@ -1,4 +1,3 @@
-Imports System.ComponentModel
 Imports System.Reflection
 Imports dalroLor
 
@@ -11,16 +10,6 @@ Imports dalroLor
 ''' the view model's insert reads SQL Server's SCOPE_IDENTITY, and the search is a modal screen.
 ''' </summary>
 Public Class Eventos_G3_Tests
-
-    ''' <summary>Enters the field, types the text and leaves it (its Validating); gives whether focus was held.</summary>
-    Private Shared Function Sair_Do_Campo(Campo As TextBox, Texto As String) As Boolean
-        ' GotFocus (ComFocus) keeps the text the field had, so an unchanged field is not checked again.
-        Variaveis.txt_DescCampo = Campo.Text
-        Campo.Text = Texto
-        Dim Saida As New CancelEventArgs
-        Levantar(Campo, "OnValidating", Saida)
-        Return Saida.Cancel
-    End Function
 
     <Fact>
     Public Sub Declaracao_de_importacao_busca_fornecedor_e_transportador_no_banco_e_abre_campos_pela_via_e_forma()
@@ -63,16 +52,16 @@ Public Class Eventos_G3_Tests
                         Assert.Equal("5"c, Digito.KeyChar)
 
                         ' A supplier shows its name; an entity that is no supplier holds the focus with an error.
-                        Assert.False(Sair_Do_Campo(Fornecedor, "5"))
+                        Assert.False(Tela_Teste.Sair_Do_Campo(Fornecedor, "5"))
                         Assert.Equal("FORNECEDOR CINCO", Campo("lblFornecedor").Text)
                         Assert.Equal("", Erros.GetError(Fornecedor))
-                        Assert.True(Sair_Do_Campo(Fornecedor, "6"))
+                        Assert.True(Tela_Teste.Sair_Do_Campo(Fornecedor, "6"))
                         Assert.Equal("FORNECEDOR CINCO", Campo("lblFornecedor").Text)
                         Assert.NotEqual("", Erros.GetError(Fornecedor))
-                        Assert.False(Sair_Do_Campo(Transportador, "6"))
+                        Assert.False(Tela_Teste.Sair_Do_Campo(Transportador, "6"))
                         Assert.Equal("TRANSPORTADORA SEIS", Campo("lblTransportador").Text)
                         ' An emptied field drops its description.
-                        Assert.False(Sair_Do_Campo(Transportador, ""))
+                        Assert.False(Tela_Teste.Sair_Do_Campo(Transportador, ""))
                         Assert.Equal("", Campo("lblTransportador").Text)
 
                         ' Sea transport opens the AFRMM; another way closes and empties it.
@@ -94,9 +83,9 @@ Public Class Eventos_G3_Tests
                         Assert.False(Campo("txtAdquirente").Enabled)
 
                         ' Values are written back with two decimals; text that is no number holds the focus.
-                        Assert.False(Sair_Do_Campo(CType(Campo("txtValorFrete"), TextBox), "1234.5"))
+                        Assert.False(Tela_Teste.Sair_Do_Campo(CType(Campo("txtValorFrete"), TextBox), "1234.5"))
                         Assert.Equal(Format(1234.5, "Standard"), Campo("txtValorFrete").Text)
-                        Assert.True(Sair_Do_Campo(CType(Campo("txtValorFrete"), TextBox), "abc"))
+                        Assert.True(Tela_Teste.Sair_Do_Campo(CType(Campo("txtValorFrete"), TextBox), "abc"))
                     End Using
                 Finally
                     Tela_Teste.Definir_Principal(Nothing)

@@ -20,14 +20,6 @@ Public Class Importar_NFCom_NFSe_Tests
         Return Regex.Replace(Replace(Sql, " WITH (NOLOCK)", ""), "\bDBO\.", "", RegexOptions.IgnoreCase)
     End Function
 
-    Private Shared Sub Definir_Campo(Tela As Form, Nome As String, Valor As Object)
-        Tela.GetType().GetField(Nome, BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(Tela, Valor)
-    End Sub
-
-    Private Shared Function Chamar(Tela As Form, Nome As String, ParamArray Argumentos As Object()) As Object
-        Return Tela.GetType().GetMethod(Nome, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Tela, Argumentos)
-    End Function
-
     Private Shared Sub Abrir_Esquema()
         ConexaoBd.CnBanco = New ADODB.Connection
         ConexaoBd.CnBanco.Open(Tela_Teste.Conexao())
@@ -64,8 +56,8 @@ Public Class Importar_NFCom_NFSe_Tests
                         Tela_Teste.Achar(Of Label)(Tela, "lblContaGerencial").Text = "VENDAS"
                         Tela_Teste.Achar(Of TextBox)(Tela, "txtCentroCusto").Text = "20"
                         Tela_Teste.Achar(Of Label)(Tela, "lblCentroCusto").Text = "COMERCIAL"
-                        Definir_Campo(Tela, "_contaGerencialObrigatorio", True)
-                        Definir_Campo(Tela, "_centroCustoObrigatorio", True)
+                        Tela_Teste.Definir(Tela, "_contaGerencialObrigatorio", True)
+                        Tela_Teste.Definir(Tela, "_centroCustoObrigatorio", True)
 
                         Dim Metodo = Tipo.GetMethod("ValidarDadosParaImportacao", BindingFlags.Instance Or BindingFlags.NonPublic)
                         Dim Notas = CType(Activator.CreateInstance(Metodo.GetParameters()(0).ParameterType), IList)
@@ -190,7 +182,7 @@ Public Class Importar_NFCom_NFSe_Tests
                         Grade.Rows.Add("123", 7, "1")
                         Grade.Rows.Add("124", 7, "1")
                         For Linha As Integer = 0 To 1
-                            Duplicadas.Add(CBool(Chamar(Tela, "IsNotaDuplicadaNoBanco", Grade.Rows(Linha).Cells)))
+                            Duplicadas.Add(CBool(Tela_Teste.Chamar(Tela, "IsNotaDuplicadaNoBanco", Grade.Rows(Linha).Cells)))
                         Next
                     End Using
                 Finally

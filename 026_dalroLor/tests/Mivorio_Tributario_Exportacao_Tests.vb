@@ -17,6 +17,11 @@ Public Class Mivorio_Tributario_Exportacao_Tests
         Return CStr(Info.GetType().GetProperty("DirectoryPath").GetValue(Info))
     End Function
 
+    ''' <summary>SQL Server's dialect for PostgreSQL (Tela_Teste.Sem_Dialeto), without the " (NoLock)" hint too.</summary>
+    Private Shared Function Traducao(Sql As String) As String
+        Return Replace(Tela_Teste.Sem_Dialeto(Sql), " (NoLock)", "")
+    End Function
+
     Private Const Empresa_Sem_Secoes As String =
         "CREATE TABLE CADEMP (CD_EMPRESA INT, X_Nota BOOLEAN, X_Nota_Referenciada BOOLEAN, X_Lancamento BOOLEAN, X_Cobranca BOOLEAN, X_Itens_Nf BOOLEAN, X_Pis_Cofins BOOLEAN, X_GNRE BOOLEAN, X_Impostos BOOLEAN);" &
         "CREATE TABLE LANCAMENTO_FISCAL_SAIDA (Cd_Lancamento INT);"
@@ -37,7 +42,7 @@ Public Class Mivorio_Tributario_Exportacao_Tests
             "CREATE TABLE LancamentoSaida_Cobrancas (Cd_Lancamento INT, Numero_Fatura_Cobranca VARCHAR(10), Vl_Fatura_Cobranca NUMERIC(12,2), Numero_Cobranca VARCHAR(10)," &
             " Data_Vencimento DATE, Valor_Duplicata NUMERIC(12,2));" &
             "INSERT INTO LancamentoSaida_Cobrancas VALUES (10, '10', 300, '10', '2026-12-10', 100), (10, '10', 300, '10', '2027-01-10', 100), (10, '10', 300, '10', '2027-02-10', 100)",
-            Function(Sql) Replace(Tela_Teste.Sem_Dialeto(Sql), " (NoLock)", ""),
+            AddressOf Traducao,
             Sub()
                 Call New Mivorio_Tributario().LctoFisSai_Faturamento(10, False)
                 Texto = File.ReadAllText(Path.Combine(Pasta(), "Lancamento_Fiscal_Saidas.xml"))
@@ -69,7 +74,7 @@ Public Class Mivorio_Tributario_Exportacao_Tests
             " Vl_Frete NUMERIC(12,2), Aliquota_ICMS NUMERIC(12,2), Aliquota_IPI NUMERIC(12,2), Vl_Base_IPI NUMERIC(12,2), Vl_Seguro NUMERIC(12,2), Vl_ICMS NUMERIC(12,2)," &
             " Vl_ICMS_ST NUMERIC(12,2), Cd_ST_ICMS VARCHAR(3), Cd_ST_IPI VARCHAR(3), X_Bonificacao BOOLEAN);" &
             "INSERT INTO LancamentoSaida_Item VALUES (10, 1, 50, 45, 2, 0, 0, '1', '1', '345', 0, '1', '1', '5102', '45', 1, 50, 45, 0, 0, 0, 0, 0, 0, 0, 0, 0, '000', '50', FALSE)",
-            Function(Sql) Replace(Tela_Teste.Sem_Dialeto(Sql), " (NoLock)", ""),
+            AddressOf Traducao,
             Sub()
                 Call New Mivorio_Tributario().LctoFisSai_Faturamento(10, False)
                 Texto = File.ReadAllText(Path.Combine(Pasta(), "Lancamento_Fiscal_Saidas.xml"))

@@ -20,8 +20,7 @@ Public Class Permissoes_Acesso_Tests
                     Sub()
                         Variaveis.Cod_Grupo_Usuario = ""
                         Variaveis.X_Permissoes_Usuario_por_Filial = False
-                        Dim Forms = Tela_Teste.Formularios()
-                        Dim Principal = Forms.GetType().GetField("m_frm_Principal", BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Forms)
+                        Dim Principal = Tela_Teste.Principal()
                         CType(GetType(frm_Principal).GetProperty("tsmFechamentoCaixa", BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Principal), ToolStripMenuItem).PerformClick()
                     End Sub)
             End Sub)

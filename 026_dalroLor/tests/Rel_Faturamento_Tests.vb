@@ -18,26 +18,6 @@ Public Class Rel_Faturamento_Tests
         Return Regex.Replace(Sql, "CONVERT\(DATETIME, ('[^']*'),\s*102\)", "CAST($1 AS TIMESTAMP)")
     End Function
 
-    ''' <summary>
-    ''' CREATE TABLE Nome with the columns listed (comma-separated): a column given with its type keeps it; otherwise DT_
-    ''' columns are dates, DS_ columns text and the others numbers.
-    ''' </summary>
-    Private Shared Function Tabela(Nome As String, Colunas As String) As String
-        Dim Definicoes As New List(Of String)
-        For Each Coluna In Colunas.Split(","c).Select(Function(c) c.Trim())
-            If Coluna.Contains(" ") Then
-                Definicoes.Add(Coluna)
-            ElseIf Coluna.StartsWith("DT_") Then
-                Definicoes.Add(Coluna & " TIMESTAMP")
-            ElseIf Coluna.StartsWith("DS_") Then
-                Definicoes.Add(Coluna & " VARCHAR(60)")
-            Else
-                Definicoes.Add(Coluna & " NUMERIC(14,2)")
-            End If
-        Next
-        Return "CREATE TABLE " & Nome & " (" & String.Join(", ", Definicoes) & "); "
-    End Function
-
     ''' <summary>Runs Acao on a designer-built billing report, for user 1 in schema Esquema made by Tabelas.</summary>
     Private Shared Sub No_Relatorio(Esquema As String, Tabelas As String, Acao As Action(Of frm_Rel_Faturamento))
         Tela_Teste.Na_Filial(Esquema, Tabelas, AddressOf Traducao,
@@ -67,10 +47,10 @@ Public Class Rel_Faturamento_Tests
             "VL_DESCONTO, VL_DESCONTO_ITEM, VL_DESCONTO_RATEADO, VL_FRETE_ITEM, VL_SEGURO, VL_OUTRAS, VL_UNITARIO_MOEDA, VL_TOTAL_MOEDA, " &
             "NR_PESO_LIQUIDO, VL_DESCONTO_AUTOMATICO, PR_DESCONTO_AUTOMATICO, VL_UNITARIO_VENDA, DS_OBS_INTERNA, DS_OBS, DS_OBS_ITENS, CD_CME, DS_CME"
         No_Relatorio("i87g_rel_fat_carteira_servico",
-            Tabela("SRE_REL_PEDIDOS_SERVICOS", Colunas) &
-            Tabela("TBL_PEDIDOS_FORMAS_PAGAMENTO", "CD_PAGAMENTO, CD_LANCAMENTO, CD_FORMA_PAGAMENTO, NR_TIPO_PAGAMENTO, VL_VALOR") &
-            Tabela("TBL_PEDIDOS_PARCELAS", "CD_PAGAMENTO, CD_CARTEIRA, VL_PARCELA") &
-            Tabela("TMP_PEDIDOS", "CD_USUARIO, " & Replace(Replace(Colunas, "CD_SERVICO", "CD_MATERIAL"), "DS_SERVICO", "DS_MATERIAL") &
+            Tela_Teste.Tabela_Relatorio("SRE_REL_PEDIDOS_SERVICOS", Colunas) &
+            Tela_Teste.Tabela_Relatorio("TBL_PEDIDOS_FORMAS_PAGAMENTO", "CD_PAGAMENTO, CD_LANCAMENTO, CD_FORMA_PAGAMENTO, NR_TIPO_PAGAMENTO, VL_VALOR") &
+            Tela_Teste.Tabela_Relatorio("TBL_PEDIDOS_PARCELAS", "CD_PAGAMENTO, CD_CARTEIRA, VL_PARCELA") &
+            Tela_Teste.Tabela_Relatorio("TMP_PEDIDOS", "CD_USUARIO, " & Replace(Replace(Colunas, "CD_SERVICO", "CD_MATERIAL"), "DS_SERVICO", "DS_MATERIAL") &
                    ", VL_M2, NR_ALTURA_ITEM, NR_LARGURA_ITEM, VL_M2_CALCULADO") &
             "INSERT INTO SRE_REL_PEDIDOS_SERVICOS (CD_PEDIDO, CD_ITEM, CD_SERVICO, CD_CARTEIRA, CD_FORMA_PAGAMENTO, VL_TOTAL_ITEM, VL_TOTAL) VALUES " &
             "(9, 1, 7, 1, 1, 0, 0), (10, 1, 7, 1, 1, 100, 100); " &
@@ -90,16 +70,16 @@ Public Class Rel_Faturamento_Tests
     Public Sub Carteira_agrupada_soma_as_parcelas_da_nota_uma_vez()
         Dim Carteiras As String() = Nothing
         No_Relatorio("i87g_rel_fat_carteira_agrupada",
-            Tabela("TBL_NOTAS_FATURAMENTO", "CD_LANCAMENTO, CD_EMPRESA, CD_FILIAL, CD_CLIENTE, CD_CARTEIRA, CD_FORMA_PAGAMENTO, CD_STATUS, DT_EMISSAO, " &
+            Tela_Teste.Tabela_Relatorio("TBL_NOTAS_FATURAMENTO", "CD_LANCAMENTO, CD_EMPRESA, CD_FILIAL, CD_CLIENTE, CD_CARTEIRA, CD_FORMA_PAGAMENTO, CD_STATUS, DT_EMISSAO, " &
                    "NR_DOCUMENTO, VL_DESCONTO, VL_DESCONTO_ITENS, CD_FRETE, VL_PRODUTOS, VL_SERVICOS, VL_FRETE, VL_OUTRAS, CD_OBRA, CD_SERIE_NF, VL_TOTAL, " &
                    "VL_IMPOSTO_RETIDO_SERVICOS, CD_TRANSPORTADOR, DT_COMPETENCIA") &
-            Tabela("TBL_NOTAS_FATURAMENTO_FORMAS_PAGAMENTO", "CD_PAGAMENTO, CD_LANCAMENTO, VL_VALOR") &
-            Tabela("TBL_NOTAS_FATURAMENTO_PARCELAS", "CD_PAGAMENTO, CD_CARTEIRA, VL_PARCELA") &
-            Tabela("TBL_NOTAS_FATURAMENTO_SERVICOS", "CD_LANCAMENTO, CD_ITEM, CD_SERVICO, CD_VENDEDOR") &
-            Tabela("TBL_MATERIAIS", "CD_MATERIAL, CD_CLASSIFICACAO") &
-            Tabela("TBL_ENTIDADES", "CD_ENTIDADE, CD_GRUPO, CD_CLASSIFICACAO, CD_TIPO, CD_REGIAO, CD_CIDADE") &
-            Tabela("TBL_ENDERECO_CIDADES", "CD_CIDADE, CD_ESTADO") &
-            Tabela("TMP_FATURAMENTO_CARTEIRA_FORMA_PAGAMENTO", "CD_USUARIO, CD_STATUS, CD_LANCAMENTO, CD_EMPRESA, CD_FILIAL, CD_CLIENTE, CD_CARTEIRA, " &
+            Tela_Teste.Tabela_Relatorio("TBL_NOTAS_FATURAMENTO_FORMAS_PAGAMENTO", "CD_PAGAMENTO, CD_LANCAMENTO, VL_VALOR") &
+            Tela_Teste.Tabela_Relatorio("TBL_NOTAS_FATURAMENTO_PARCELAS", "CD_PAGAMENTO, CD_CARTEIRA, VL_PARCELA") &
+            Tela_Teste.Tabela_Relatorio("TBL_NOTAS_FATURAMENTO_SERVICOS", "CD_LANCAMENTO, CD_ITEM, CD_SERVICO, CD_VENDEDOR") &
+            Tela_Teste.Tabela_Relatorio("TBL_MATERIAIS", "CD_MATERIAL, CD_CLASSIFICACAO") &
+            Tela_Teste.Tabela_Relatorio("TBL_ENTIDADES", "CD_ENTIDADE, CD_GRUPO, CD_CLASSIFICACAO, CD_TIPO, CD_REGIAO, CD_CIDADE") &
+            Tela_Teste.Tabela_Relatorio("TBL_ENDERECO_CIDADES", "CD_CIDADE, CD_ESTADO") &
+            Tela_Teste.Tabela_Relatorio("TMP_FATURAMENTO_CARTEIRA_FORMA_PAGAMENTO", "CD_USUARIO, CD_STATUS, CD_LANCAMENTO, CD_EMPRESA, CD_FILIAL, CD_CLIENTE, CD_CARTEIRA, " &
                    "CD_FORMA_PAGAMENTO, DT_EMISSAO, NR_DOCUMENTO, VL_TOTAL, VL_TOTAL_LANCAMENTO, VL_PRODUTOS, VL_SERVICOS, VL_ACRESCIMO, VL_ACRESCIMO_ITEM, " &
                    "VL_DESCONTO, VL_DESCONTO_ITEM, CD_NOME_PROMOCAO, DT_INICIO_PROMOCAO TEXT, DT_FIM_PROMOCAO TEXT, DS_ORIGEM, VL_FRETE, VL_OUTRAS, " &
                    "CD_CLASSIFICACAO, VL_IMPOSTO_RETIDO_SERVICOS, CD_OBRA, CD_ENTIDADE_PDV_FORMAS_PAGAMENTO_MULTIPLAS") &
@@ -126,7 +106,7 @@ Public Class Rel_Faturamento_Tests
     Public Sub Montagem_de_carga_acha_o_funcionario_em_qualquer_funcao()
         Dim Cargas As String() = Nothing
         No_Relatorio("i87g_rel_fat_montagem_carga",
-            Tabela("SRE_REL_MONTAGEM_CARGAS_NF_FATURAMENTO", "CD_LANCAMENTO, CD_CARGA, CD_ROTA, CD_ORIGEM, CD_VEICULO, CD_ENTIDADE, CD_RESPONSAVEL, " &
+            Tela_Teste.Tabela_Relatorio("SRE_REL_MONTAGEM_CARGAS_NF_FATURAMENTO", "CD_LANCAMENTO, CD_CARGA, CD_ROTA, CD_ORIGEM, CD_VEICULO, CD_ENTIDADE, CD_RESPONSAVEL, " &
                    "CD_AJUDANTE_UM, CD_AJUDANTE_DOIS, CD_AJUDANTE_TRES, CD_CONFERENTE, CD_CARTEIRA, CD_STATUS, CD_FORMA_PAGAMENTO, CD_VENDEDOR, " &
                    "DT_EMISSAO_CARGA, DT_EMISSAO, NR_DOCUMENTO, NR_PESO_BRUTO, NR_PESO_LIQUIDO, NR_DDD_CLIENTE, VL_FRETE, VL_SEGURO, VL_OUTRAS, VL_DESCONTO, " &
                    "VL_PRODUTOS, VL_TOTAL, VL_BASE_ICMS, VL_BASE_ICMS_SUBST, VL_BASE_IPI, VL_ICMS, VL_ICMS_SUBST, VL_IPI, DS_RESPONSAVEL, DS_AJUDANTE_UM, " &
@@ -165,9 +145,9 @@ Public Class Rel_Faturamento_Tests
         Dim Do_Produto = "DT_ENTREGA_ITEM, VL_M2, NR_ALTURA_ITEM, NR_LARGURA_ITEM, VL_M2_CALCULADO, VL_UNITARIO_FRETE, DS_COMANDO, DS_MODELO, " &
             "VL_MARGEM_CALCULADA, PR_MARGEM_CALCULADA, PR_LUCRO_CALCULADO, VL_UNITARIO_LIQUIDO, VL_TOTAL_LIQUIDO"
         No_Relatorio("i89a_rel_fat_pedidos_layout_padrao",
-            Tabela("SRE_REL_PEDIDOS", Comuns & ", CD_MATERIAL, DS_MATERIAL, " & Do_Produto) &
-            Tabela("SRE_REL_PEDIDOS_SERVICOS", Comuns & ", CD_SERVICO, DS_SERVICO, VL_TOTAL") &
-            Tabela("TMP_PEDIDOS", "CD_USUARIO, " & Comuns & ", CD_MATERIAL, DS_MATERIAL, VL_TOTAL, " & Do_Produto) &
+            Tela_Teste.Tabela_Relatorio("SRE_REL_PEDIDOS", Comuns & ", CD_MATERIAL, DS_MATERIAL, " & Do_Produto) &
+            Tela_Teste.Tabela_Relatorio("SRE_REL_PEDIDOS_SERVICOS", Comuns & ", CD_SERVICO, DS_SERVICO, VL_TOTAL") &
+            Tela_Teste.Tabela_Relatorio("TMP_PEDIDOS", "CD_USUARIO, " & Comuns & ", CD_MATERIAL, DS_MATERIAL, VL_TOTAL, " & Do_Produto) &
             "INSERT INTO SRE_REL_PEDIDOS (CD_PEDIDO, CD_ITEM, CD_MATERIAL, DT_ENTREGA) VALUES (1, 1, 7, '2026-03-10'); " &
             "INSERT INTO SRE_REL_PEDIDOS_SERVICOS (CD_PEDIDO, CD_ITEM, CD_SERVICO, DT_ENTREGA) VALUES (1, 1, 8, '2026-03-10')",
             Sub(Tela)
@@ -202,12 +182,12 @@ Public Class Rel_Faturamento_Tests
         Dim Ordens As String() = Nothing
         Dim Horas = "HR_INICIO, HR_FIM, HR_INICIO_MANHA, HR_FIM_MANHA, HR_INICIO_TARDE, HR_FIM_TARDE, NR_HORIMETRO_INICIAL, NR_HORIMETRO_FINAL, DT_SERVICO"
         No_Relatorio(Esquema,
-            Tabela("SRE_REL_ORDEM_SERVICO_ITENS", Colunas_Ordem_Servico & ", CD_MATERIAL, DS_MATERIAL, DS_UNIDADE, VL_DESCONTO_ITEM, VL_DESCONTO_RATEADO") &
-            Tabela("SRE_REL_ORDEM_SERVICO_SERVICOS", Colunas_Ordem_Servico & ", CD_SERVICO, DS_SERVICO, " & Horas) &
-            Tabela("TMP_ORDEM_SERVICO", "CD_USUARIO, " & Colunas_Ordem_Servico & ", CD_MATERIAL, DS_MATERIAL, DS_UNIDADE, VL_DESCONTO_ITEM, " &
+            Tela_Teste.Tabela_Relatorio("SRE_REL_ORDEM_SERVICO_ITENS", Colunas_Ordem_Servico & ", CD_MATERIAL, DS_MATERIAL, DS_UNIDADE, VL_DESCONTO_ITEM, VL_DESCONTO_RATEADO") &
+            Tela_Teste.Tabela_Relatorio("SRE_REL_ORDEM_SERVICO_SERVICOS", Colunas_Ordem_Servico & ", CD_SERVICO, DS_SERVICO, " & Horas) &
+            Tela_Teste.Tabela_Relatorio("TMP_ORDEM_SERVICO", "CD_USUARIO, " & Colunas_Ordem_Servico & ", CD_MATERIAL, DS_MATERIAL, DS_UNIDADE, VL_DESCONTO_ITEM, " &
                    "VL_DESCONTO_RATEADO, " & Horas) &
-            Tabela("TBL_ORDEM_SERVICO", "CD_ORDEM, CD_MARCA") &
-            Tabela("TBL_ORDEM_SERVICO_EQUIPAMENTOS", "CD_ORDEM, CD_MARCA") &
+            Tela_Teste.Tabela_Relatorio("TBL_ORDEM_SERVICO", "CD_ORDEM, CD_MARCA") &
+            Tela_Teste.Tabela_Relatorio("TBL_ORDEM_SERVICO_EQUIPAMENTOS", "CD_ORDEM, CD_MARCA") &
             "INSERT INTO SRE_REL_ORDEM_SERVICO_ITENS (CD_ORDEM, CD_ITEM, CD_MATERIAL, DT_EMISSAO, DT_GARANTIA) VALUES " &
             "(1, 1, 5, '2026-03-10', '2026-02-10'), (2, 1, 5, '2026-03-10', '2026-03-10'), (3, 1, 5, '2026-03-10', '2026-05-10'); " &
             "INSERT INTO TBL_ORDEM_SERVICO_EQUIPAMENTOS VALUES (1, 3), (2, 7), (3, 9)",

@@ -1,5 +1,4 @@
 Imports System.Globalization
-Imports System.Reflection
 Imports System.Text.RegularExpressions
 Imports System.Threading
 Imports dalroLor
@@ -48,10 +47,6 @@ Public Class Rel_Financeiro_Tests
             End Sub)
     End Sub
 
-    Private Shared Sub Chamar(Tela As frm_Rel_Financeiro, Metodo As String)
-        GetType(frm_Rel_Financeiro).GetMethod(Metodo, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Tela, Nothing)
-    End Sub
-
     Private Const Adiantamentos As String =
         "CD_ENTIDADE, CD_EMPRESA, CD_FILIAL, VL_ENTRADA, VL_SAIDA, DT_LANCAMENTO, CD_LCTO_TRANSFERENCIA, DS_REFERENTE, " &
         "CD_CONTA_CORRENTE_ENTRADA, CD_LCTO_CP, NR_PARCELA, CD_ITEM, X_ADTO_FORNECEDOR, X_ADTO_CLIENTE, CD_LCTO_CR, CD_CONTA_CORRENTE_SAIDA"
@@ -62,7 +57,7 @@ Public Class Rel_Financeiro_Tests
         Tela_Teste.Achar(Of TextBox)(Tela, "txt_DtFinal").Text = "31/03/2026"
         Tela_Teste.Achar(Of TextBox)(Tela, "ed_Empresa").Text = Empresas
         Tela_Teste.Achar(Of ComboBox)(Tela, "cmb_Adiantamento_Superior_Zero").SelectedIndex = Zerados
-        Chamar(Tela, "Adiantamentos")
+        Tela_Teste.Chamar(Tela, "Adiantamentos")
     End Sub
 
     ''' <summary>
@@ -125,7 +120,7 @@ Public Class Rel_Financeiro_Tests
                 Tela_Teste.Achar(Of ComboBox)(Tela, "cmb_Data_Filtrar").SelectedIndex = 0
                 Tela_Teste.Achar(Of ComboBox)(Tela, "cmb_Antecipar_Postergar_CR_CP").SelectedIndex = 0
                 Tela_Teste.Achar(Of TextBox)(Tela, "txt_Cotacao_Moeda").Text = ""
-                Chamar(Tela, "Contas_APagar")
+                Tela_Teste.Chamar(Tela, "Contas_APagar")
                 Titulos = Tela_Teste.Linhas("SELECT CD_LANCAMENTO || ' ' || CAST(VL_COTACAO AS INT) FROM TMP_FINANCEIRO_CONTAS_APAGAR WHERE CD_USUARIO = 1")
             End Sub)
         Assert.Equal({"1 0"}, Titulos)

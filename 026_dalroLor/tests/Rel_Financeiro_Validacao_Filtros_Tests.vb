@@ -1,4 +1,3 @@
-Imports System.ComponentModel
 Imports System.Globalization
 Imports System.Threading
 Imports dalroLor
@@ -22,14 +21,6 @@ Public Class Rel_Financeiro_Validacao_Filtros_Tests
             End Sub)
     End Function
 
-    ''' <summary>Enters the field, types the text and leaves it (its Validating).</summary>
-    Private Shared Sub Sair_Do_Campo(Campo As TextBox, Texto As String)
-        ' GotFocus (ComFocus) keeps the text the field had, so an unchanged field is not checked again.
-        Variaveis.txt_DescCampo = Campo.Text
-        Campo.Text = Texto
-        Tela_Teste.Levantar(Campo, "OnValidating", New CancelEventArgs)
-    End Sub
-
     ''' <summary>
     ''' The user types service 99, which is no service, and the field is marked "Nenhum Registro com este Código."; then
     ''' the user clears the field and leaves it. The field is no longer marked, so the report can run without a service.
@@ -43,9 +34,9 @@ Public Class Rel_Financeiro_Validacao_Filtros_Tests
             "INSERT INTO TBL_MATERIAIS VALUES (7, 'INSTALACAO', 50, 1)",
             Sub(Tela, Erros)
                 Dim Servico = Tela_Teste.Achar(Of TextBox)(Tela, "txt_Servico")
-                Sair_Do_Campo(Servico, "99")
+                Tela_Teste.Sair_Do_Campo(Servico, "99")
                 Antes = Erros.GetError(Servico)
-                Sair_Do_Campo(Servico, "")
+                Tela_Teste.Sair_Do_Campo(Servico, "")
                 Depois = Erros.GetError(Servico)
             End Sub)
         Assert.Equal("Nenhum Registro com este Código.", Antes)
@@ -64,7 +55,7 @@ Public Class Rel_Financeiro_Validacao_Filtros_Tests
             Sub(Tela, Erros)
                 Dim Campo = Tela_Teste.Achar(Of TextBox)(Tela, "txt_Pr_Juros")
                 Campo.Text = "2,00"
-                Sair_Do_Campo(Campo, "")
+                Tela_Teste.Sair_Do_Campo(Campo, "")
                 Juros = Campo.Text
                 Zero = Format(0.0, "Standard")
             End Sub)

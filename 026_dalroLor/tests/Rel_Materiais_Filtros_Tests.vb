@@ -1,4 +1,3 @@
-Imports System.ComponentModel
 Imports System.Reflection
 Imports dalroLor
 
@@ -8,16 +7,6 @@ Imports dalroLor
 ''' DBO., WITH (NOLOCK)). The main window stands without its WPF login, whose ErrorProvider the handlers mark.
 ''' </summary>
 Public Class Rel_Materiais_Filtros_Tests
-
-    ''' <summary>Types the text into the field and leaves it (its Validating); gives whether focus was held.</summary>
-    Private Shared Function Sair_Do_Campo(Campo As TextBox, Texto As String) As Boolean
-        ' GotFocus (ComFocus) keeps the text the field had, so an unchanged field is not checked again.
-        Variaveis.txt_DescCampo = Campo.Text
-        Campo.Text = Texto
-        Dim Saida As New CancelEventArgs
-        Tela_Teste.Levantar(Campo, "OnValidating", Saida)
-        Return Saida.Cancel
-    End Function
 
     ''' <summary>
     ''' No stock nature 99 exists. The user types 99 in the stock nature field and leaves it: the field is marked and
@@ -34,9 +23,9 @@ Public Class Rel_Materiais_Filtros_Tests
             Sub()
                 Using Tela = Tela_Teste.Desenhada(Of frm_Rel_Materiais)()
                     Dim Natureza = Tela_Teste.Achar(Of TextBox)(Tela, "txt_CME")
-                    Segurou = Sair_Do_Campo(Natureza, "99")
+                    Segurou = Tela_Teste.Sair_Do_Campo(Natureza, "99")
                     Erro_Errado = Tela_Teste.Erros_Principal().GetError(Natureza)
-                    Sair_Do_Campo(Natureza, "")
+                    Tela_Teste.Sair_Do_Campo(Natureza, "")
                     Erro_Vazio = Tela_Teste.Erros_Principal().GetError(Natureza)
                 End Using
             End Sub)

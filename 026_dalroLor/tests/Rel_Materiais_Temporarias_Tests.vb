@@ -1,5 +1,4 @@
 Imports System.Globalization
-Imports System.Reflection
 Imports System.Text.RegularExpressions
 Imports System.Threading
 Imports dalroLor
@@ -18,26 +17,6 @@ Public Class Rel_Materiais_Temporarias_Tests
         Return Regex.Replace(Sql, "CONVERT\(DATETIME, ('[^']*'),\s*102\)", "CAST($1 AS TIMESTAMP)")
     End Function
 
-    ''' <summary>
-    ''' CREATE TABLE Nome with the columns listed (comma-separated): a column given with its type keeps it; otherwise DT_
-    ''' columns are dates, DS_ columns text and the others numbers.
-    ''' </summary>
-    Private Shared Function Tabela(Nome As String, Colunas As String) As String
-        Dim Definicoes As New List(Of String)
-        For Each Coluna In Colunas.Split(","c).Select(Function(c) c.Trim())
-            If Coluna.Contains(" ") Then
-                Definicoes.Add(Coluna)
-            ElseIf Coluna.StartsWith("DT_") Then
-                Definicoes.Add(Coluna & " TIMESTAMP")
-            ElseIf Coluna.StartsWith("DS_") Then
-                Definicoes.Add(Coluna & " VARCHAR(60)")
-            Else
-                Definicoes.Add(Coluna & " NUMERIC(14,2)")
-            End If
-        Next
-        Return "CREATE TABLE " & Nome & " (" & String.Join(", ", Definicoes) & "); "
-    End Function
-
     ''' <summary>Runs Acao on a designer-built materials report, for user 1 in schema Esquema made by Tabelas.</summary>
     Private Shared Sub No_Relatorio(Esquema As String, Tabelas As String, Acao As Action(Of frm_Rel_Materiais))
         Tela_Teste.Na_Filial(Esquema, Tabelas, AddressOf Traducao,
@@ -47,10 +26,6 @@ Public Class Rel_Materiais_Temporarias_Tests
                     Acao(Tela)
                 End Using
             End Sub)
-    End Sub
-
-    Private Shared Sub Chamar(Tela As frm_Rel_Materiais, Metodo As String)
-        GetType(frm_Rel_Materiais).GetMethod(Metodo, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Tela, Nothing)
     End Sub
 
     ''' <summary>
@@ -63,16 +38,16 @@ Public Class Rel_Materiais_Temporarias_Tests
         Dim Colunas = "CD_MATERIAL, DT_ATUALIZACAO, NR_DOCUMENTO, DS_ENTIDADE, VL_ANTERIOR, VL_ATUALIZADO, VL_ULTIMA_COMPRA, VL_ICMS, VL_PIS, " &
             "VL_COFINS, VL_FRETE, VL_OUTRAS, NR_PR_LUCRO, NR_PR_DESPESAS_FIXAS"
         No_Relatorio("i89e_rel_mat_markup",
-            Tabela("SRE_MATERIAIS_HISTORICO_MARKUP", "CD_USUARIO, CD_ORIGEM, CD_FILIAL_MATERIAL VARCHAR(20), " & Colunas) &
-            Tabela("TMP_MATERIAIS_HISTORICO_MARKUP", "CD_USUARIO, CD_USUARIO_ATUALIZOU, " & Colunas) &
-            Tabela("TBL_MATERIAIS_ESTOQUE", "CD_MATERIAL, CD_FILIAL, CD_EMPRESA, NR_ESTOQUE_DISPONIVEL") &
+            Tela_Teste.Tabela_Relatorio("SRE_MATERIAIS_HISTORICO_MARKUP", "CD_USUARIO, CD_ORIGEM, CD_FILIAL_MATERIAL VARCHAR(20), " & Colunas) &
+            Tela_Teste.Tabela_Relatorio("TMP_MATERIAIS_HISTORICO_MARKUP", "CD_USUARIO, CD_USUARIO_ATUALIZOU, " & Colunas) &
+            Tela_Teste.Tabela_Relatorio("TBL_MATERIAIS_ESTOQUE", "CD_MATERIAL, CD_FILIAL, CD_EMPRESA, NR_ESTOQUE_DISPONIVEL") &
             "INSERT INTO TBL_MATERIAIS_ESTOQUE VALUES (7, 1, 1, 0); " &
             "INSERT INTO TMP_MATERIAIS_HISTORICO_MARKUP (CD_USUARIO, CD_MATERIAL, DT_ATUALIZACAO) VALUES (2, 7, '2026-03-10')",
             Sub(Tela)
                 Tela_Teste.Achar(Of TextBox)(Tela, "txt_DtInicial").Text = "01/03/2026"
                 Tela_Teste.Achar(Of TextBox)(Tela, "txt_DtFinal").Text = "31/03/2026"
                 Tela_Teste.Achar(Of ComboBox)(Tela, "cmb_Exibir_Produtos_Sem_Estoque").SelectedIndex = 1
-                Chamar(Tela, "Historico_Alteracoes_Markupt")
+                Tela_Teste.Chamar(Tela, "Historico_Alteracoes_Markupt")
                 Outro = Tela_Teste.Linhas("SELECT CAST(CD_MATERIAL AS INT) FROM TMP_MATERIAIS_HISTORICO_MARKUP WHERE CD_USUARIO = 2")
             End Sub)
         Assert.Equal({"7"}, Outro)
@@ -88,9 +63,9 @@ Public Class Rel_Materiais_Temporarias_Tests
         Dim Colunas = "CD_ENTRADA, CD_PEDIDO, CD_ITEM, CD_EMPRESA, CD_FILIAL, CD_CLIENTE, CD_MATERIAL, DS_MATERIAL, DS_UNIDADE, DT_ENTRADA, DT_ENTREGA, " &
             "NR_QUANTIDADE, VL_CUSTO, DS_OBS, DS_OBS_ITEM, DS_COMENTARIOS, CD_STATUS, CD_SUBGRUPO, CD_GRUPO, CD_OBRA"
         No_Relatorio("i89e_rel_mat_ordem_producao",
-            Tabela("SRE_REL_ORDEM_PRODUCAO_PRODUTO_PRODUZIDO", Colunas) &
-            Tabela("SRE_REL_ORDEM_PRODUCAO_CONSUMO", Colunas & ", CD_MATERIAL_CONSUMO, DS_MATERIAL_CONSUMO, DS_UNIDADE_CONSUMO") &
-            Tabela("TMP_ORDEM_PRODUCAO", "CD_USUARIO, " & Colunas & ", CD_MATERIAL_CONSUMO, DS_MATERIAL_CONSUMO, DS_UNIDADE_CONSUMO, " &
+            Tela_Teste.Tabela_Relatorio("SRE_REL_ORDEM_PRODUCAO_PRODUTO_PRODUZIDO", Colunas) &
+            Tela_Teste.Tabela_Relatorio("SRE_REL_ORDEM_PRODUCAO_CONSUMO", Colunas & ", CD_MATERIAL_CONSUMO, DS_MATERIAL_CONSUMO, DS_UNIDADE_CONSUMO") &
+            Tela_Teste.Tabela_Relatorio("TMP_ORDEM_PRODUCAO", "CD_USUARIO, " & Colunas & ", CD_MATERIAL_CONSUMO, DS_MATERIAL_CONSUMO, DS_UNIDADE_CONSUMO, " &
                    "NR_QUANTIDADE_CONSUMO, VL_CUSTO_CONSUMO, X_CONSUMO") &
             "INSERT INTO SRE_REL_ORDEM_PRODUCAO_PRODUTO_PRODUZIDO (CD_ENTRADA, CD_EMPRESA, CD_FILIAL, CD_MATERIAL, DT_ENTREGA) VALUES " &
             "(1, 1, 1, 7, '2026-03-10'), (2, 2, 1, 7, '2026-03-11'), (3, 3, 1, 7, '2026-03-12')",
@@ -98,7 +73,7 @@ Public Class Rel_Materiais_Temporarias_Tests
                 Tela_Teste.Achar(Of TextBox)(Tela, "txt_DtInicial").Text = "01/03/2026"
                 Tela_Teste.Achar(Of TextBox)(Tela, "txt_DtFinal").Text = "31/03/2026"
                 Tela_Teste.Achar(Of TextBox)(Tela, "ed_Empresa").Text = "1;2"
-                Chamar(Tela, "Ordem_Producao")
+                Tela_Teste.Chamar(Tela, "Ordem_Producao")
                 Ordens = Tela_Teste.Linhas("SELECT CAST(CD_ENTRADA AS INT) FROM TMP_ORDEM_PRODUCAO WHERE CD_USUARIO = 1 ORDER BY 1")
             End Sub)
         Assert.Equal({"1", "2"}, Ordens)
@@ -114,11 +89,11 @@ Public Class Rel_Materiais_Temporarias_Tests
         Dim Estoque As String() = Nothing
         Dim Outro As String() = Nothing
         No_Relatorio("i89e_rel_mat_series",
-            Tabela("SEL_CONSULTA_ESTOQUE_SERIES_NOTA_FISCAL_ENTRADA", "CD_ENTRADA, CD_NOTA, CD_LANCAMENTO, CD_REQUISICAO, CD_EMPRESA, CD_FILIAL, " &
+            Tela_Teste.Tabela_Relatorio("SEL_CONSULTA_ESTOQUE_SERIES_NOTA_FISCAL_ENTRADA", "CD_ENTRADA, CD_NOTA, CD_LANCAMENTO, CD_REQUISICAO, CD_EMPRESA, CD_FILIAL, " &
                    "CD_MATERIAL, DS_NR_SERIE, CD_STATUS, DT_HORA_LCTO, X_ENTRADA") &
             String.Concat({"NOTAS_EMITIDAS", "NOTAS_EMITIDAS_SAIDAS", "NOTAS_FATURAMENTO", "REQUISICAO", "ORDEM_PRODUCAO", "ORDEM_PRODUCAO_PRODUTO_PRODUZIDO"}.
                 Select(Function(v) "CREATE TABLE SEL_CONSULTA_ESTOQUE_SERIES_" & v & " (LIKE SEL_CONSULTA_ESTOQUE_SERIES_NOTA_FISCAL_ENTRADA); ")) &
-            Tabela("TMP_MATERIAIS_ESTOQUE_NUMEROS_SERIE", "CD_LANCAMENTO, CD_EMPRESA, CD_FILIAL, CD_USUARIO, DS_ORIGEM, CD_MATERIAL, DS_NR_SERIE, " &
+            Tela_Teste.Tabela_Relatorio("TMP_MATERIAIS_ESTOQUE_NUMEROS_SERIE", "CD_LANCAMENTO, CD_EMPRESA, CD_FILIAL, CD_USUARIO, DS_ORIGEM, CD_MATERIAL, DS_NR_SERIE, " &
                    "X_SAIU NUMERIC(1) DEFAULT 0") &
             "INSERT INTO SEL_CONSULTA_ESTOQUE_SERIES_NOTA_FISCAL_ENTRADA (CD_ENTRADA, CD_EMPRESA, CD_FILIAL, CD_MATERIAL, DS_NR_SERIE, CD_STATUS, DT_HORA_LCTO) VALUES " &
             "(10, 1, 1, 7, 'S1', 2, '2026-03-01'), (10, 1, 1, 7, 'S2', 2, '2026-03-01'), (10, 1, 1, 7, 'S3', 2, '2026-03-01'); " &
@@ -130,7 +105,7 @@ Public Class Rel_Materiais_Temporarias_Tests
             "(10, 1, 1, 2, 'NFE', 7, 'S3')",
             Sub(Tela)
                 Tela_Teste.Achar(Of TextBox)(Tela, "txt_DtFinal").Text = "2026-03-31"
-                Chamar(Tela, "Get_Estoque_Series")
+                Tela_Teste.Chamar(Tela, "Get_Estoque_Series")
                 Estoque = Tela_Teste.Linhas("SELECT DISTINCT DS_NR_SERIE FROM TMP_MATERIAIS_ESTOQUE_NUMEROS_SERIE WHERE CD_USUARIO = 1 ORDER BY 1")
                 Outro = Tela_Teste.Linhas("SELECT DS_NR_SERIE || ' ' || CAST(X_SAIU AS INT) FROM TMP_MATERIAIS_ESTOQUE_NUMEROS_SERIE WHERE CD_USUARIO = 2")
             End Sub)

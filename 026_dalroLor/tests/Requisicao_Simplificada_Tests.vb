@@ -1,5 +1,4 @@
 Imports System.ComponentModel
-Imports System.Reflection
 Imports dalroLor
 
 ''' <summary>
@@ -14,14 +13,6 @@ Public Class Requisicao_Simplificada_Tests
     Private Shared Function Com_Banco(Tabelas As String, Acao As Action) As List(Of String)
         Return Tela_Teste.Na_Filial(Esquema, Tabelas, AddressOf Tela_Teste.Sem_Dialeto, Acao)
     End Function
-
-    Private Shared Function Chamar(Tela As Form, Metodo As String, ParamArray Argumentos As Object()) As Object
-        Return GetType(frm_Requisicao_Simplificada).GetMethod(Metodo, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Tela, Argumentos)
-    End Function
-
-    Private Shared Sub Definir(Tela As Form, Campo As String, Valor As Object)
-        GetType(frm_Requisicao_Simplificada).GetField(Campo, BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(Tela, Valor)
-    End Sub
 
     ''' <summary>
     ''' Requisition 7 has a material line of 100,00 with a discount of 10,00 (10%) and a service line of 50,00. The item
@@ -38,10 +29,10 @@ Public Class Requisicao_Simplificada_Tests
                   "INSERT INTO SEL_REQUISICAO_SERVICOS VALUES (41, 2, 7, 900, 'MONTAGEM', 1, 50, 50)",
             Sub()
                 Using Tela = Tela_Teste.Desenhada(Of frm_Requisicao_Simplificada)()
-                    Definir(Tela, "Ds_Pesquisa_Item", New DataSet)
-                    Definir(Tela, "Bs_Pesquisa_Item", New BindingSource)
+                    Tela_Teste.Definir(Tela, "Ds_Pesquisa_Item", New DataSet)
+                    Tela_Teste.Definir(Tela, "Bs_Pesquisa_Item", New BindingSource)
                     Achar(Of Label)(Tela, "lbl_Cod").Text = "7"
-                    Chamar(Tela, "Carrega_Grid_Itens")
+                    Tela_Teste.Chamar(Tela, "Carrega_Grid_Itens")
                     Dim Grade = Achar(Of DataGridView)(Tela, "dgv_Detalhamento")
                     Dim Material = Grade.Rows.Cast(Of DataGridViewRow)().First(Function(Linha) CInt(Linha.Cells("CD_MATERIAL").Value) = 500)
                     Desconto = Material.Cells("VL_DESCONTO").Value
@@ -71,7 +62,7 @@ Public Class Requisicao_Simplificada_Tests
                     Achar(Of TextBox)(Tela, "ed_VlTotal_Item").Text = "0"
                     Achar(Of TextBox)(Tela, "txt_VlDesconto_Item").Text = "0"
                     Achar(Of TextBox)(Tela, "txt_PrDesconto_Item").Text = "0"
-                    Chamar(Tela, "txt_VlDesconto_Validating", Tela, New CancelEventArgs)
+                    Tela_Teste.Chamar(Tela, "txt_VlDesconto_Validating", Tela, New CancelEventArgs)
                     Percentual = Achar(Of TextBox)(Tela, "txt_PrDesconto_Item").Text
                 End Using
             End Sub)
@@ -90,15 +81,15 @@ Public Class Requisicao_Simplificada_Tests
                   "DS_TAG_CAMPO VARCHAR(60), X_ENABLE BOOLEAN, CD_EMPRESA INT)",
             Sub()
                 Using Tela = Tela_Teste.Desenhada(Of frm_Requisicao_Simplificada)()
-                    Definir(Tela, "TbPermissoes", ConexaoBd.CnBanco.Execute("SELECT TRUE AS X_INCLUIR, TRUE AS X_EXCLUIR, TRUE AS X_ALTERAR"))
-                    Definir(Tela, "X_Permitir_Alterar_Carteira_Requisicao", True)
-                    Definir(Tela, "X_Permitir_Alterar_Forma_Pgto_Requisicao", True)
-                    Definir(Tela, "Vetor_Dados_Anterior", New String(0) {})
+                    Tela_Teste.Definir(Tela, "TbPermissoes", ConexaoBd.CnBanco.Execute("SELECT TRUE AS X_INCLUIR, TRUE AS X_EXCLUIR, TRUE AS X_ALTERAR"))
+                    Tela_Teste.Definir(Tela, "X_Permitir_Alterar_Carteira_Requisicao", True)
+                    Tela_Teste.Definir(Tela, "X_Permitir_Alterar_Forma_Pgto_Requisicao", True)
+                    Tela_Teste.Definir(Tela, "Vetor_Dados_Anterior", New String(0) {})
                     Dim Campos As Control() = {Achar(Of Control)(Tela, "txt_Carteira"), Achar(Of Control)(Tela, "btn_Carteira"),
                                                Achar(Of Control)(Tela, "txt_FrPagto"), Achar(Of Control)(Tela, "btn_FrPagto")}
-                    Chamar(Tela, "Controla_Botoes", CByte(3))
+                    Tela_Teste.Chamar(Tela, "Controla_Botoes", CByte(3))
                     Na_Edicao.AddRange(Campos.Select(Function(Campo) Campo.Enabled))
-                    Chamar(Tela, "Controla_Botoes", CByte(4))
+                    Tela_Teste.Chamar(Tela, "Controla_Botoes", CByte(4))
                     Na_Leitura.AddRange(Campos.Select(Function(Campo) Campo.Enabled))
                 End Using
             End Sub)
@@ -124,7 +115,7 @@ Public Class Requisicao_Simplificada_Tests
                     Achar(Of TextBox)(Tela, "txt_Vendedor").Text = "5"
                     Achar(Of Label)(Tela, "lbl_Vendedor").Text = "VENDEDOR ANTIGO"
                     Achar(Of TextBox)(Tela, "txt_Cliente").Text = "30"
-                    Chamar(Tela, "Get_Dados_Padrao_Cliente")
+                    Tela_Teste.Chamar(Tela, "Get_Dados_Padrao_Cliente")
                     Codigo = Achar(Of TextBox)(Tela, "txt_Vendedor").Text
                     Nome = Achar(Of Label)(Tela, "lbl_Vendedor").Text
                 End Using

@@ -8,10 +8,6 @@ Imports dalroLor
 ''' </summary>
 Public Class Requisicao_Tests
 
-    Private Shared Sub Definir(Tela As frm_Requisicao, Campo As String, Valor As Object)
-        GetType(frm_Requisicao).GetField(Campo, BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(Tela, Valor)
-    End Sub
-
     ''' <summary>
     ''' The branch checks work orders on its SKC server, which can't be reached, and the accounting account asks for a
     ''' work order. The user fills customer 1, branch 1 and both dates, leaves the work order blank and saves: the save
@@ -33,13 +29,13 @@ Public Class Requisicao_Tests
                     Dim Requisicao As New ADODB.Recordset
                     Requisicao.ActiveConnection = ConexaoBd.CnBanco
                     Requisicao.CursorLocation = ADODB.CursorLocationEnum.adUseClient
-                    Definir(Tela, "TbRequisicao", Requisicao)
-                    Definir(Tela, "X_Obriga_OT", True)
-                    Definir(Tela, "Ds_Endereco_Servidor_SKC", "127.0.0.1")
-                    Definir(Tela, "Nr_Porta_SKC", "1")
-                    Definir(Tela, "Ds_Banco_Dados_SKC", "SKC")
-                    Definir(Tela, "Ds_Usuario_SKC", "skc")
-                    Definir(Tela, "Ds_Senha_SKC", "skc")
+                    Tela_Teste.Definir(Tela, "TbRequisicao", Requisicao)
+                    Tela_Teste.Definir(Tela, "X_Obriga_OT", True)
+                    Tela_Teste.Definir(Tela, "Ds_Endereco_Servidor_SKC", "127.0.0.1")
+                    Tela_Teste.Definir(Tela, "Nr_Porta_SKC", "1")
+                    Tela_Teste.Definir(Tela, "Ds_Banco_Dados_SKC", "SKC")
+                    Tela_Teste.Definir(Tela, "Ds_Usuario_SKC", "skc")
+                    Tela_Teste.Definir(Tela, "Ds_Senha_SKC", "skc")
                     CType(GetType(frm_Requisicao).GetProperty("btn_Salvar", BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Tela), ToolStripButton).Enabled = True
                     Achar(Of TextBox)(Tela, "txt_Cliente").Text = "1"
                     Achar(Of TextBox)(Tela, "ed_Filial").Text = "1"

@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports System.Text.RegularExpressions
 Imports dalroLor
 
@@ -33,10 +32,6 @@ Public Class Tabela_Contabil_Tests
             End Sub)
     End Sub
 
-    Private Shared Sub Chamar(Tela As frm_Tabela_Contabil, Metodo As String)
-        GetType(frm_Tabela_Contabil).GetMethod(Metodo, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Tela, Nothing)
-    End Sub
-
     ''' <summary>
     ''' Table 5 (single posting) holds items 2 and 5 with no company and no rule; table 6 (multiple posting, company 1)
     ''' holds items 4 with rule A and 7 with rule B, and rule A is in the rule box. Renumbering each table gives its items
@@ -51,11 +46,11 @@ Public Class Tabela_Contabil_Tests
             Sub(Tela)
                 Tela_Teste.Achar(Of Label)(Tela, "lbl_Cod").Text = "5"
                 Tela_Teste.Achar(Of ComboBox)(Tela, "cmb_Multipla_Contabilizacao").SelectedIndex = 0
-                Chamar(Tela, "Atualiza_Item")
+                Tela_Teste.Chamar(Tela, "Atualiza_Item")
                 Tela_Teste.Achar(Of Label)(Tela, "lbl_Cod").Text = "6"
                 Tela_Teste.Achar(Of ComboBox)(Tela, "cmb_Multipla_Contabilizacao").SelectedIndex = 1
                 Tela_Teste.Achar(Of TextBox)(Tela, "txt_Regra_Contabil").Text = "A"
-                Chamar(Tela, "Atualiza_Item")
+                Tela_Teste.Chamar(Tela, "Atualiza_Item")
                 Itens = Tela_Teste.Linhas("SELECT CD_TABELA_CONTABIL || ':' || CD_ITEM || ':' || COALESCE(DS_REGRA, '-') " &
                                           "FROM TBL_CONTABIL_TABELA_CONTABIL_CONFIGURACAO ORDER BY CD_TABELA_CONTABIL, CD_ITEM")
             End Sub)
@@ -76,7 +71,7 @@ Public Class Tabela_Contabil_Tests
                 Tela_Teste.Achar(Of ComboBox)(Tela, "cmb_Origem_Credito").SelectedIndex = 0
                 Tela_Teste.Achar(Of ComboBox)(Tela, "cmb_Origem_Debito").SelectedIndex = 0
                 Tela_Teste.Achar(Of TextBox)(Tela, "txt_Historico").Text = "7"
-                Chamar(Tela, "SalvarConfiguracao")
+                Tela_Teste.Chamar(Tela, "SalvarConfiguracao")
                 Itens = Tela_Teste.Linhas("SELECT CD_ITEM || ':' || CD_ORIGEM_DEBITO || ':' || CD_ORIGEM_CREDITO || ':' || CD_HISTORICO_PADRAO " &
                                           "FROM TBL_CONTABIL_TABELA_CONTABIL_CONFIGURACAO WHERE CD_TABELA_CONTABIL = 5")
             End Sub)
@@ -105,11 +100,11 @@ Public Class Tabela_Contabil_Tests
                 Tela_Teste.Achar(Of TextBox)(Tela, "txt_Conta_Debito").Text = "200"
                 Item.Text = "2"
                 Historico.Text = "21"
-                Chamar(Tela, "SalvarConfiguracao")
+                Tela_Teste.Chamar(Tela, "SalvarConfiguracao")
                 Mostrados.Add(Item.Text & ":" & Historico.Text)
                 Item.Text = ""
                 Historico.Text = "30"
-                Chamar(Tela, "SalvarConfiguracao")
+                Tela_Teste.Chamar(Tela, "SalvarConfiguracao")
                 Mostrados.Add(Item.Text & ":" & Historico.Text)
             End Sub)
         Assert.Equal({"2:21", "3:30"}, Mostrados)

@@ -1,3 +1,4 @@
+Imports System.ComponentModel
 Imports System.Data
 Imports System.Data.Common
 Imports System.IO
@@ -69,11 +70,15 @@ Friend Module Tela_Teste
         Return Erros_Principal()
     End Function
 
+    ''' <summary>The main window that is the program's default instance.</summary>
+    Public Function Principal() As Object
+        Dim Forms = Formularios()
+        Return Forms.GetType().GetField("m_frm_Principal", BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Forms)
+    End Function
+
     ''' <summary>The ErrorProvider of the main window that is the program's default instance.</summary>
     Public Function Erros_Principal() As ErrorProvider
-        Dim Forms = Formularios()
-        Dim Principal = Forms.GetType().GetField("m_frm_Principal", BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Forms)
-        Return CType(GetType(frm_Principal).GetProperty("ErrorProvider", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(Principal), ErrorProvider)
+        Return CType(GetType(frm_Principal).GetProperty("ErrorProvider", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(Principal()), ErrorProvider)
     End Function
 
     ''' <summary>
@@ -102,6 +107,26 @@ Friend Module Tela_Teste
         Controle.GetType().GetMethod(Metodo, BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, {Argumento.GetType()}, Nothing).Invoke(Controle, {Argumento})
     End Sub
 
+    ''' <summary>Enters the field, types the text and leaves it (its Validating); gives whether focus was held.</summary>
+    Public Function Sair_Do_Campo(Campo As TextBox, Texto As String) As Boolean
+        ' GotFocus (ComFocus) keeps the text the field had, so an unchanged field is not checked again.
+        Variaveis.txt_DescCampo = Campo.Text
+        Campo.Text = Texto
+        Dim Saida As New CancelEventArgs
+        Levantar(Campo, "OnValidating", Saida)
+        Return Saida.Cancel
+    End Function
+
+    ''' <summary>Calls the screen's non-public method Metodo with Argumentos; gives what it returns.</summary>
+    Public Function Chamar(Tela As Form, Metodo As String, ParamArray Argumentos As Object()) As Object
+        Return Tela.GetType().GetMethod(Metodo, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Tela, Argumentos)
+    End Function
+
+    ''' <summary>Sets the screen's non-public field Campo to Valor.</summary>
+    Public Sub Definir(Tela As Form, Campo As String, Valor As Object)
+        Tela.GetType().GetField(Campo, BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(Tela, Valor)
+    End Sub
+
     Public Function Achar(Of T As Control)(Tela As Form, Nome As String) As T
         Return CType(Tela.Controls.Find(Nome, True)(0), T)
     End Function
@@ -116,6 +141,26 @@ Friend Module Tela_Teste
         Loop
         Rs.Close()
         Return Lidas.ToArray()
+    End Function
+
+    ''' <summary>
+    ''' CREATE TABLE Nome with the columns listed (comma-separated): a column given with its type keeps it; otherwise DT_
+    ''' columns are dates, DS_ columns text and the others numbers.
+    ''' </summary>
+    Public Function Tabela_Relatorio(Nome As String, Colunas As String) As String
+        Dim Definicoes As New List(Of String)
+        For Each Coluna In Colunas.Split(","c).Select(Function(c) c.Trim())
+            If Coluna.Contains(" ") Then
+                Definicoes.Add(Coluna)
+            ElseIf Coluna.StartsWith("DT_") Then
+                Definicoes.Add(Coluna & " TIMESTAMP")
+            ElseIf Coluna.StartsWith("DS_") Then
+                Definicoes.Add(Coluna & " VARCHAR(60)")
+            Else
+                Definicoes.Add(Coluna & " NUMERIC(14,2)")
+            End If
+        Next
+        Return "CREATE TABLE " & Nome & " (" & String.Join(", ", Definicoes) & "); "
     End Function
 
     ''' <summary>
