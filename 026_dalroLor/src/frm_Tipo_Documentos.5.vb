@@ -435,7 +435,7 @@ Partial Public Class frm_Tipo_Documentos
             ' visibility is recalculated.
             If txt_CME.Text = "" Then
                 Provider_Erro(frm_Principal.ErrorProvider, txt_CME, "Código da Natureza é Obrigatório.", ErrorIconAlignment.MiddleLeft)
-                lbl_CME_Transferencia.Text = ""
+                lbl_CME.Text = ""
                 Exit Sub
             End If
 
