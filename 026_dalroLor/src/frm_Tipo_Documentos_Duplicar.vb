@@ -108,6 +108,7 @@ Public Class frm_Tipo_Documentos_Duplicar
 
     <System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining Or System.Runtime.CompilerServices.MethodImplOptions.NoOptimization)> _
     Private Sub btn_Executar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Executar.Click
+        Dim Rst As ADODB.Recordset = Nothing
         Try
 
             Dim cont_Gravacao As Long
@@ -144,7 +145,7 @@ Public Class frm_Tipo_Documentos_Duplicar
 
             cont_Gravacao = 0
 
-            Dim Rst As New ADODB.Recordset
+            Rst = New ADODB.Recordset
 
             Dim TotReg As Long
 
@@ -184,7 +185,7 @@ Public Class frm_Tipo_Documentos_Duplicar
                             '### Grava registro
                             CnBanco.Execute("INSERT INTO Faturamento_Documentacao_Tipos (Empresa,Codigo,Incluido_Por,Alterado_Por,Incluido_Data,Alterado_Data,Excluido_Por,Excluido_Data) " & _
                             "SELECT TOP 1 " & txt_Empresa_Destino.Text & "," & .Fields("codigo").Value & _
-                            ",'" & Codigo_Usuario & "," & Codigo_Usuario & ",getdate(),getdate(),'',Null FROM Faturamento_Documentacao_Tipos WHERE Codigo = " & .Fields("codigo").Value)
+                            ",'" & Codigo_Usuario & "','" & Codigo_Usuario & "',getdate(),getdate(),'',Null FROM Faturamento_Documentacao_Tipos WHERE Codigo = " & .Fields("codigo").Value)
 
                             cont_Gravacao = cont_Gravacao + 1
 
@@ -246,6 +247,7 @@ Public Class frm_Tipo_Documentos_Duplicar
             MsgBox("Tipos de Documentos Copiados para a Empresa: " & lbl_Empresa_Destino.Text & vbNewLine & vbNewLine & "Registro: " & cont_Gravacao, MsgBoxStyle.Information, My.Application.Info.Title)
 
         Catch ex As Exception
+            Fechar_Recordset(Rst)
             Trata_Erros(ex.Message & vbNewLine & "Forms: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
     End Sub
