@@ -150,7 +150,7 @@ Fim_Rotina:
             Application.DoEvents()
 
             If Comando = 0 Then
-                If Not btn_Novo.Enabled Then Exit Sub
+                If Not btn_Novo.Enabled Then frm_Principal.st_Status.Text = "Pronto." : Exit Sub
                 ' A disabled Editar button is taken to mean there are unsaved edits, so the user
                 ' is asked before they are left.
                 If Not btn_Editar.Enabled Then
