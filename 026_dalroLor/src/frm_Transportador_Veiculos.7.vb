@@ -279,11 +279,14 @@ Partial Public Class frm_Transportador_Veiculos
                     ' duplicate. Only the first matching vehicle code is shown, even when several
                     ' rows match.
                     If MsgBox("Placa já Cadastrada Para Esse Transportador Para o Veículo: " & .Fields.Item("CD_VEICULO").Value & vbCr & vbCr & "Confirma Cadastrar Placa Duplicada?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = vbYes Then
+                        .Close()
                         Return True
                     Else
+                        .Close()
                         Return False
                     End If
                 Else
+                    .Close()
                     Return True
                 End If
             End With
