@@ -28,19 +28,22 @@ Partial Public Class frm_Transportador_Veiculos
                     "AND CD_EMPRESA = " & Variaveis.Codigo_Empresa
 
                 Rst_Sql.Open(Sql, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockReadOnly)
-                Sql = String.Empty
+                Try
+                    Sql = String.Empty
 
-                If Rst_Sql.RecordCount = 0 Then
-                    Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo, "Nenhum Registro com este Código.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
-                    ' Cancelling keeps focus in the box until a code that exists for this company
-                    ' is typed, or the text is not numeric.
-                    e.Cancel = True
-                Else
-                    lbl_Centro_Custo.Text = CStr(Rst_Sql.Fields("DS_CENTRO_CUSTO").Value)
-                    Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
-                End If
+                    If Rst_Sql.RecordCount = 0 Then
+                        Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo, "Nenhum Registro com este Código.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
+                        ' Cancelling keeps focus in the box until a code that exists for this company
+                        ' is typed, or the text is not numeric.
+                        e.Cancel = True
+                    Else
+                        lbl_Centro_Custo.Text = CStr(Rst_Sql.Fields("DS_CENTRO_CUSTO").Value)
+                        Provider_Erro(frm_Principal.ErrorProvider, txt_Centro_Custo, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
+                    End If
 
-                Rst_Sql.Close()
+                Finally
+                    Rst_Sql.Close()
+                End Try
                 Rst_Sql = Nothing
             Else
                 ' Non-numeric input, including an empty box, is not rejected; it only clears the
