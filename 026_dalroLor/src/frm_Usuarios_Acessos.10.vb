@@ -48,6 +48,7 @@ Partial Public Class frm_Usuarios_Acessos
                         ' the Catch and no statement for this tab is executed.
                         CnBanco.Execute(SQL)
                     Else
+                        Call Loading_Fim(False)
                         Exit Sub
                     End If
                 Case "Faturamento"
@@ -61,6 +62,7 @@ Partial Public Class frm_Usuarios_Acessos
                         Next
                         CnBanco.Execute(SQL)
                     Else
+                        Call Loading_Fim(False)
                         Exit Sub
                     End If
                 Case "Financeiro"
@@ -70,6 +72,7 @@ Partial Public Class frm_Usuarios_Acessos
                         Next
                         CnBanco.Execute(SQL)
                     Else
+                        Call Loading_Fim(False)
                         Exit Sub
                     End If
                 Case "Estoque"
@@ -79,6 +82,7 @@ Partial Public Class frm_Usuarios_Acessos
                         Next
                         CnBanco.Execute(SQL)
                     Else
+                        Call Loading_Fim(False)
                         Exit Sub
                     End If
                 Case "Compras"
@@ -88,6 +92,7 @@ Partial Public Class frm_Usuarios_Acessos
                         Next
                         CnBanco.Execute(SQL)
                     Else
+                        Call Loading_Fim(False)
                         Exit Sub
                     End If
                 Case "Gerenciador Empresa"
@@ -97,6 +102,7 @@ Partial Public Class frm_Usuarios_Acessos
                         Next
                         CnBanco.Execute(SQL)
                     Else
+                        Call Loading_Fim(False)
                         Exit Sub
                     End If
                 Case "Contabilidade"
@@ -106,6 +112,7 @@ Partial Public Class frm_Usuarios_Acessos
                         Next
                         CnBanco.Execute(SQL)
                     Else
+                        Call Loading_Fim(False)
                         Exit Sub
                     End If
                 Case "NF-e"
@@ -115,6 +122,7 @@ Partial Public Class frm_Usuarios_Acessos
                         Next
                         CnBanco.Execute(SQL)
                     Else
+                        Call Loading_Fim(False)
                         Exit Sub
                     End If
                 Case "Administração"
@@ -124,6 +132,7 @@ Partial Public Class frm_Usuarios_Acessos
                         Next
                         CnBanco.Execute(SQL)
                     Else
+                        Call Loading_Fim(False)
                         Exit Sub
                     End If
                 Case "Arquivos"
@@ -133,6 +142,7 @@ Partial Public Class frm_Usuarios_Acessos
                         Next
                         CnBanco.Execute(SQL)
                     Else
+                        Call Loading_Fim(False)
                         Exit Sub
                     End If
                 Case "CT-e"
@@ -142,6 +152,7 @@ Partial Public Class frm_Usuarios_Acessos
                         Next
                         CnBanco.Execute(SQL)
                     Else
+                        Call Loading_Fim(False)
                         Exit Sub
                     End If
                 Case "Cereais"
@@ -151,6 +162,7 @@ Partial Public Class frm_Usuarios_Acessos
                         Next
                         CnBanco.Execute(SQL)
                     Else
+                        Call Loading_Fim(False)
                         Exit Sub
                     End If
             End Select
