@@ -28,7 +28,7 @@ Partial Public Class frm_Usuarios_Acessos
 
                 Case "Ajuda"
                     ' An empty grid leaves without any update and without a message.
-                    If dgv_Acessos_Ajuda.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Ajuda.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
 
                     For i = 0 To dgv_Acessos_Ajuda.RowCount - 1
                         If dgv_Acessos_Ajuda.RowCount <= 0 Then Exit Sub
@@ -44,7 +44,7 @@ Partial Public Class frm_Usuarios_Acessos
                     ConexaoBd.CnBanco.Execute(VL_COMANDOS)
 
                 Case "Faturamento"
-                    If dgv_Acessos_Faturamento.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Faturamento.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
 
                     For i = 0 To dgv_Acessos_Faturamento.RowCount - 1
                         If dgv_Acessos_Faturamento.RowCount <= 0 Then Exit Sub
@@ -53,7 +53,7 @@ Partial Public Class frm_Usuarios_Acessos
                     ConexaoBd.CnBanco.Execute(VL_COMANDOS)
 
                 Case "Financeiro"
-                    If dgv_Acessos_Financeiro.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Financeiro.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
 
                     For i = 0 To dgv_Acessos_Financeiro.RowCount - 1
                         VL_COMANDOS &= "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_INCLUIR = 1 WHERE CD_FORMULARIO = " & CLng(dgv_Acessos_Financeiro.Rows(i).Cells(0).Value) & " AND CD_CODUSUARIO = " & CLng(frm_Usuarios.lbl_Cod.Text) & vbCrLf
@@ -61,7 +61,7 @@ Partial Public Class frm_Usuarios_Acessos
                     ConexaoBd.CnBanco.Execute(VL_COMANDOS)
 
                 Case "Estoque"
-                    If dgv_Acessos_Estoque.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Estoque.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
 
                     For i = 0 To dgv_Acessos_Estoque.RowCount - 1
                         VL_COMANDOS &= "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_INCLUIR = 1 WHERE CD_FORMULARIO = " & CLng(dgv_Acessos_Estoque.Rows(i).Cells(0).Value) & " AND CD_CODUSUARIO = " & CLng(frm_Usuarios.lbl_Cod.Text) & vbCrLf
@@ -69,7 +69,7 @@ Partial Public Class frm_Usuarios_Acessos
                     ConexaoBd.CnBanco.Execute(VL_COMANDOS)
 
                 Case "Compras"
-                    If dgv_Acessos_Compras.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Compras.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
 
                     For i = 0 To dgv_Acessos_Compras.RowCount - 1
                         VL_COMANDOS &= "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_INCLUIR = 1 WHERE CD_FORMULARIO = " & CLng(dgv_Acessos_Compras.Rows(i).Cells(0).Value) & " AND CD_CODUSUARIO = " & CLng(frm_Usuarios.lbl_Cod.Text) & vbCrLf
@@ -77,7 +77,7 @@ Partial Public Class frm_Usuarios_Acessos
                     ConexaoBd.CnBanco.Execute(VL_COMANDOS)
 
                 Case "Gerenciador Empresa"
-                    If dgv_Acessos_Gerenciador.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Gerenciador.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
 
                     For i = 0 To dgv_Acessos_Gerenciador.RowCount - 1
                         VL_COMANDOS &= "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_INCLUIR = 1 WHERE CD_FORMULARIO = " & CLng(dgv_Acessos_Gerenciador.Rows(i).Cells(0).Value) & " AND CD_CODUSUARIO = " & CLng(frm_Usuarios.lbl_Cod.Text) & vbCrLf
@@ -86,7 +86,7 @@ Partial Public Class frm_Usuarios_Acessos
 
 
                 Case "Contabilidade"
-                    If dgv_Acessos_Contabilidade.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Contabilidade.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
 
                     For i = 0 To dgv_Acessos_Contabilidade.RowCount - 1
                         VL_COMANDOS &= "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_INCLUIR = 1 WHERE CD_FORMULARIO = " & CLng(dgv_Acessos_Contabilidade.Rows(i).Cells(0).Value) & " AND CD_CODUSUARIO = " & CLng(frm_Usuarios.lbl_Cod.Text) & vbCrLf
@@ -94,7 +94,7 @@ Partial Public Class frm_Usuarios_Acessos
                     ConexaoBd.CnBanco.Execute(VL_COMANDOS)
 
                 Case "NF-e"
-                    If dgv_Acessos_NFE.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_NFE.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
 
                     For i = 0 To dgv_Acessos_NFE.RowCount - 1
                         VL_COMANDOS &= "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_INCLUIR = 1 WHERE CD_FORMULARIO = " & CLng(dgv_Acessos_NFE.Rows(i).Cells(0).Value) & " AND CD_CODUSUARIO = " & CLng(frm_Usuarios.lbl_Cod.Text) & vbCrLf
@@ -103,7 +103,7 @@ Partial Public Class frm_Usuarios_Acessos
 
 
                 Case "Administração"
-                    If dgv_Acessos_Administracao.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Administracao.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
 
                     For i = 0 To dgv_Acessos_Administracao.RowCount - 1
                         VL_COMANDOS &= "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_INCLUIR = 1 WHERE CD_FORMULARIO = " & CLng(dgv_Acessos_Administracao.Rows(i).Cells(0).Value) & " AND CD_CODUSUARIO = " & CLng(frm_Usuarios.lbl_Cod.Text) & vbCrLf
@@ -111,7 +111,7 @@ Partial Public Class frm_Usuarios_Acessos
                     ConexaoBd.CnBanco.Execute(VL_COMANDOS)
 
                 Case "Arquivos"
-                    If dgv_Acessos_Exportacao.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Exportacao.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
 
                     For i = 0 To dgv_Acessos_Exportacao.RowCount - 1
                         VL_COMANDOS &= "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_INCLUIR = 1 WHERE CD_FORMULARIO = " & CLng(dgv_Acessos_Exportacao.Rows(i).Cells(0).Value) & " AND CD_CODUSUARIO = " & CLng(frm_Usuarios.lbl_Cod.Text) & vbCrLf
@@ -119,7 +119,7 @@ Partial Public Class frm_Usuarios_Acessos
                     ConexaoBd.CnBanco.Execute(VL_COMANDOS)
 
                 Case "CT-e"
-                    If dgv_Acessos_CTE.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_CTE.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
 
                     For i = 0 To dgv_Acessos_CTE.RowCount - 1
                         VL_COMANDOS &= "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_INCLUIR = 1 WHERE CD_FORMULARIO = " & CLng(dgv_Acessos_CTE.Rows(i).Cells(0).Value) & " AND CD_CODUSUARIO = " & CLng(frm_Usuarios.lbl_Cod.Text) & vbCrLf
@@ -127,7 +127,7 @@ Partial Public Class frm_Usuarios_Acessos
                     ConexaoBd.CnBanco.Execute(VL_COMANDOS)
 
                 Case "Cereais"
-                    If dgv_Acessos_Agricola.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Agricola.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
 
                     For i = 0 To dgv_Acessos_Agricola.RowCount - 1
                         VL_COMANDOS &= "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_INCLUIR = 1 WHERE CD_FORMULARIO = " & CLng(dgv_Acessos_Agricola.Rows(i).Cells(0).Value) & " AND CD_CODUSUARIO = " & CLng(frm_Usuarios.lbl_Cod.Text) & vbCrLf
