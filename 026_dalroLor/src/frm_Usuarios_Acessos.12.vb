@@ -39,8 +39,7 @@ Partial Public Class frm_Usuarios_Acessos
                 Exit Sub
             End If
 
-            ' Started before the grid check, so an empty grid leaves through Exit Sub before
-            ' Loading_Fim runs.
+            ' Started before the grid check, so an empty grid ends it before leaving.
             Loading_Inicia(False)
             TabSelecionada = tab_Acessos.SelectedTab.Text
 
@@ -50,7 +49,7 @@ Partial Public Class frm_Usuarios_Acessos
 
                 Case "Ajuda"
                     ' An empty grid ends the handler here with no message and no refresh.
-                    If dgv_Acessos_Ajuda.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Ajuda.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
                     For Indice = 0 To dgv_Acessos_Ajuda.RowCount - 1
                         If dgv_Acessos_Ajuda.RowCount <= 0 Then Exit Sub
                         ' Builds one UPDATE per row, separated by line breaks. Three rows give
@@ -68,7 +67,7 @@ Partial Public Class frm_Usuarios_Acessos
 
 
                 Case "Faturamento"
-                    If dgv_Acessos_Faturamento.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Faturamento.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
                     For Indice = 0 To dgv_Acessos_Faturamento.RowCount - 1
                         If dgv_Acessos_Faturamento.RowCount <= 0 Then Exit Sub
                         Sql = Sql _
@@ -79,7 +78,7 @@ Partial Public Class frm_Usuarios_Acessos
                     CnBanco.Execute(Sql)
 
                 Case "Financeiro"
-                    If dgv_Acessos_Financeiro.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Financeiro.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
                     For Indice = 0 To dgv_Acessos_Financeiro.RowCount - 1
                         Sql = Sql _
                               & "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_ALTERAR = 1 WHERE CD_FORMULARIO = " &
@@ -89,7 +88,7 @@ Partial Public Class frm_Usuarios_Acessos
                     CnBanco.Execute(Sql)
 
                 Case "Estoque"
-                    If dgv_Acessos_Estoque.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Estoque.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
                     For Indice = 0 To dgv_Acessos_Estoque.RowCount - 1
                         Sql = Sql _
                               & "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_ALTERAR = 1 WHERE CD_FORMULARIO = " &
@@ -99,7 +98,7 @@ Partial Public Class frm_Usuarios_Acessos
                     CnBanco.Execute(Sql)
 
                 Case "Compras"
-                    If dgv_Acessos_Compras.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Compras.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
                     For Indice = 0 To dgv_Acessos_Compras.RowCount - 1
                         Sql = Sql _
                               & "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_ALTERAR = 1 WHERE CD_FORMULARIO = " &
@@ -109,7 +108,7 @@ Partial Public Class frm_Usuarios_Acessos
                     CnBanco.Execute(Sql)
 
                 Case "Gerenciador Empresa"
-                    If dgv_Acessos_Gerenciador.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Gerenciador.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
                     For Indice = 0 To dgv_Acessos_Gerenciador.RowCount - 1
                         Sql = Sql _
                               & "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_ALTERAR = 1 WHERE CD_FORMULARIO = " &
@@ -119,7 +118,7 @@ Partial Public Class frm_Usuarios_Acessos
                     CnBanco.Execute(Sql)
 
                 Case "Contabilidade"
-                    If dgv_Acessos_Contabilidade.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Contabilidade.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
                     For Indice = 0 To dgv_Acessos_Contabilidade.RowCount - 1
                         Sql = Sql _
                               & "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_ALTERAR = 1 WHERE CD_FORMULARIO = " &
@@ -129,7 +128,7 @@ Partial Public Class frm_Usuarios_Acessos
                     CnBanco.Execute(Sql)
 
                 Case "NF-e"
-                    If dgv_Acessos_NFE.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_NFE.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
                     For Indice = 0 To dgv_Acessos_NFE.RowCount - 1
                         Sql = Sql _
                               & "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_ALTERAR = 1 WHERE CD_FORMULARIO = " &
@@ -139,7 +138,7 @@ Partial Public Class frm_Usuarios_Acessos
                     CnBanco.Execute(Sql)
 
                 Case "Administração"
-                    If dgv_Acessos_Administracao.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Administracao.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
                     For Indice = 0 To dgv_Acessos_Administracao.RowCount - 1
                         Sql = Sql _
                               & "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_ALTERAR = 1 WHERE CD_FORMULARIO = " &
@@ -151,7 +150,7 @@ Partial Public Class frm_Usuarios_Acessos
                 ' The "Arquivos" caption maps to dgv_Acessos_Exportacao, so the caption and the
                 ' grid name differ.
                 Case "Arquivos"
-                    If dgv_Acessos_Exportacao.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Exportacao.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
                     For Indice = 0 To dgv_Acessos_Exportacao.RowCount - 1
                         Sql = Sql _
                               & "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_ALTERAR = 1 WHERE CD_FORMULARIO = " &
@@ -161,7 +160,7 @@ Partial Public Class frm_Usuarios_Acessos
                     CnBanco.Execute(Sql)
 
                 Case "CT-e"
-                    If dgv_Acessos_CTE.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_CTE.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
                     For Indice = 0 To dgv_Acessos_CTE.RowCount - 1
                         Sql = Sql _
                               & "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_ALTERAR = 1 WHERE CD_FORMULARIO = " &
@@ -172,7 +171,7 @@ Partial Public Class frm_Usuarios_Acessos
 
                 ' The "Cereais" caption maps to dgv_Acessos_Agricola.
                 Case "Cereais"
-                    If dgv_Acessos_Agricola.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Agricola.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
                     For Indice = 0 To dgv_Acessos_Agricola.RowCount - 1
                         Sql = Sql _
                               & "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_ALTERAR = 1 WHERE CD_FORMULARIO = " &
@@ -191,7 +190,7 @@ Partial Public Class frm_Usuarios_Acessos
 
         Catch ex As Exception
             ' The method name is added so the logged error shows which event failed. This path
-            ' skips Loading_Fim and Pesquisar.
+            ' skips Pesquisar; Trata_Erros ends the loading state.
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " &
                         System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
