@@ -22,7 +22,7 @@ Partial Public Class frm_Usuarios_Acessos
 
                     ' An empty grid leaves the method before any SQL is built. No success message
                     ' is shown and the list is not reloaded.
-                    If dgv_Acessos_Ajuda.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Ajuda.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
 
                     For _Contador = 0 To dgv_Acessos_Ajuda.RowCount - 1
 
@@ -42,7 +42,7 @@ Partial Public Class frm_Usuarios_Acessos
 
                 Case "Faturamento"
 
-                    If dgv_Acessos_Faturamento.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Faturamento.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
 
                     For _Contador = 0 To dgv_Acessos_Faturamento.RowCount - 1
 
@@ -56,7 +56,7 @@ Partial Public Class frm_Usuarios_Acessos
 
                 Case "Financeiro"
 
-                    If dgv_Acessos_Financeiro.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Financeiro.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
 
                     For _Contador = 0 To dgv_Acessos_Financeiro.RowCount - 1
 
@@ -68,7 +68,7 @@ Partial Public Class frm_Usuarios_Acessos
 
                 Case "Estoque"
 
-                    If dgv_Acessos_Estoque.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Estoque.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
 
                     For _Contador = 0 To dgv_Acessos_Estoque.RowCount - 1
 
@@ -80,7 +80,7 @@ Partial Public Class frm_Usuarios_Acessos
 
                 Case "Compras"
 
-                    If dgv_Acessos_Compras.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Compras.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
 
                     For _Contador = 0 To dgv_Acessos_Compras.RowCount - 1
 
@@ -93,7 +93,7 @@ Partial Public Class frm_Usuarios_Acessos
                 ' The tab caption here is "Gerenciador Empresa", not just "Gerenciador".
                 Case "Gerenciador Empresa"
 
-                    If dgv_Acessos_Gerenciador.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Gerenciador.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
 
                     For _Contador = 0 To dgv_Acessos_Gerenciador.RowCount - 1
 
@@ -105,7 +105,7 @@ Partial Public Class frm_Usuarios_Acessos
 
                 Case "Contabilidade"
 
-                    If dgv_Acessos_Contabilidade.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Contabilidade.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
 
                     For _Contador = 0 To dgv_Acessos_Contabilidade.RowCount - 1
 
@@ -117,7 +117,7 @@ Partial Public Class frm_Usuarios_Acessos
 
                 Case "NF-e"
 
-                    If dgv_Acessos_NFE.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_NFE.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
 
                     For _Contador = 0 To dgv_Acessos_NFE.RowCount - 1
 
@@ -129,7 +129,7 @@ Partial Public Class frm_Usuarios_Acessos
 
                 Case "Administração"
 
-                    If dgv_Acessos_Administracao.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Administracao.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
 
                     For _Contador = 0 To dgv_Acessos_Administracao.RowCount - 1
 
@@ -142,7 +142,7 @@ Partial Public Class frm_Usuarios_Acessos
                 ' The "Arquivos" tab is backed by dgv_Acessos_Exportacao.
                 Case "Arquivos"
 
-                    If dgv_Acessos_Exportacao.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Exportacao.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
 
                     For _Contador = 0 To dgv_Acessos_Exportacao.RowCount - 1
 
@@ -154,7 +154,7 @@ Partial Public Class frm_Usuarios_Acessos
 
                 Case "CT-e"
 
-                    If dgv_Acessos_CTE.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_CTE.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
 
                     For _Contador = 0 To dgv_Acessos_CTE.RowCount - 1
 
@@ -167,7 +167,7 @@ Partial Public Class frm_Usuarios_Acessos
                 ' The "Cereais" tab is backed by dgv_Acessos_Agricola.
                 Case "Cereais"
 
-                    If dgv_Acessos_Agricola.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Agricola.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
 
                     For _Contador = 0 To dgv_Acessos_Agricola.RowCount - 1
 
