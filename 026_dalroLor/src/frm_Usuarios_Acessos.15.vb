@@ -23,9 +23,9 @@ Partial Public Class frm_Usuarios_Acessos
             ' grids.
             Select Case tab_Acessos.SelectedTab.Text
                 Case "Ajuda"
-                    ' An empty grid leaves here, which also skips Loading_Fim, the success message
-                    ' and the reload.
-                    If Not dgv_Acessos_Ajuda.RowCount > 0 Then Exit Sub
+                    ' An empty grid closes the loading indicator and leaves here, skipping the
+                    ' success message and the reload.
+                    If Not dgv_Acessos_Ajuda.RowCount > 0 Then Loading_Fim(False) : Exit Sub
                     For X = 0 To dgv_Acessos_Ajuda.RowCount - 1
                         If Not dgv_Acessos_Ajuda.RowCount > 0 Then Exit Sub
                         ' Cells(0) must hold the numeric form code and lbl_Cod the numeric user
@@ -41,7 +41,7 @@ Partial Public Class frm_Usuarios_Acessos
                     ' converted.
                     CnBanco.Execute(sSQL)
                 Case "Faturamento"
-                    If Not dgv_Acessos_Faturamento.RowCount > 0 Then Exit Sub
+                    If Not dgv_Acessos_Faturamento.RowCount > 0 Then Loading_Fim(False) : Exit Sub
                     For X = 0 To dgv_Acessos_Faturamento.RowCount - 1
                         If Not dgv_Acessos_Faturamento.RowCount > 0 Then Exit Sub
                         sSQL += "UPDATE DBO.TBL_USUARIOS_PERMISSOES" +
@@ -51,7 +51,7 @@ Partial Public Class frm_Usuarios_Acessos
                     Next
                     CnBanco.Execute(sSQL)
                 Case "Financeiro"
-                    If Not dgv_Acessos_Financeiro.RowCount > 0 Then Exit Sub
+                    If Not dgv_Acessos_Financeiro.RowCount > 0 Then Loading_Fim(False) : Exit Sub
                     For X = 0 To dgv_Acessos_Financeiro.RowCount - 1
                         ' Same pattern as above: one UPDATE per row, sent together after the loop.
                         sSQL += "UPDATE DBO.TBL_USUARIOS_PERMISSOES" +
@@ -61,7 +61,7 @@ Partial Public Class frm_Usuarios_Acessos
                     Next
                     CnBanco.Execute(sSQL)
                 Case "Estoque"
-                    If Not dgv_Acessos_Estoque.RowCount > 0 Then Exit Sub
+                    If Not dgv_Acessos_Estoque.RowCount > 0 Then Loading_Fim(False) : Exit Sub
                     For X = 0 To dgv_Acessos_Estoque.RowCount - 1
                         sSQL += "UPDATE DBO.TBL_USUARIOS_PERMISSOES" +
                                                             " SET X_OCULTA_PESQUISA = 1" +
@@ -70,7 +70,7 @@ Partial Public Class frm_Usuarios_Acessos
                     Next
                     CnBanco.Execute(sSQL)
                 Case "Compras"
-                    If Not dgv_Acessos_Compras.RowCount > 0 Then Exit Sub
+                    If Not dgv_Acessos_Compras.RowCount > 0 Then Loading_Fim(False) : Exit Sub
                     For X = 0 To dgv_Acessos_Compras.RowCount - 1
                         sSQL += "UPDATE DBO.TBL_USUARIOS_PERMISSOES" +
                                                             " SET X_OCULTA_PESQUISA = 1" +
@@ -79,7 +79,7 @@ Partial Public Class frm_Usuarios_Acessos
                     Next
                     CnBanco.Execute(sSQL)
                 Case "Gerenciador Empresa"
-                    If Not dgv_Acessos_Gerenciador.RowCount > 0 Then Exit Sub
+                    If Not dgv_Acessos_Gerenciador.RowCount > 0 Then Loading_Fim(False) : Exit Sub
                     For X = 0 To dgv_Acessos_Gerenciador.RowCount - 1
                         sSQL += "UPDATE DBO.TBL_USUARIOS_PERMISSOES" +
                                                             " SET X_OCULTA_PESQUISA = 1" +
@@ -88,7 +88,7 @@ Partial Public Class frm_Usuarios_Acessos
                     Next
                     CnBanco.Execute(sSQL)
                 Case "Contabilidade"
-                    If Not dgv_Acessos_Contabilidade.RowCount > 0 Then Exit Sub
+                    If Not dgv_Acessos_Contabilidade.RowCount > 0 Then Loading_Fim(False) : Exit Sub
                     For X = 0 To dgv_Acessos_Contabilidade.RowCount - 1
                         sSQL += "UPDATE DBO.TBL_USUARIOS_PERMISSOES" +
                                                             " SET X_OCULTA_PESQUISA = 1" +
@@ -97,7 +97,7 @@ Partial Public Class frm_Usuarios_Acessos
                     Next
                     CnBanco.Execute(sSQL)
                 Case "NF-e"
-                    If Not dgv_Acessos_NFE.RowCount > 0 Then Exit Sub
+                    If Not dgv_Acessos_NFE.RowCount > 0 Then Loading_Fim(False) : Exit Sub
                     For X = 0 To dgv_Acessos_NFE.RowCount - 1
                         sSQL += "UPDATE DBO.TBL_USUARIOS_PERMISSOES" +
                                                             " SET X_OCULTA_PESQUISA = 1" +
@@ -106,7 +106,7 @@ Partial Public Class frm_Usuarios_Acessos
                     Next
                     CnBanco.Execute(sSQL)
                 Case "Administração"
-                    If Not dgv_Acessos_Administracao.RowCount > 0 Then Exit Sub
+                    If Not dgv_Acessos_Administracao.RowCount > 0 Then Loading_Fim(False) : Exit Sub
                     For X = 0 To dgv_Acessos_Administracao.RowCount - 1
                         sSQL += "UPDATE DBO.TBL_USUARIOS_PERMISSOES" +
                                                             " SET X_OCULTA_PESQUISA = 1" +
@@ -116,7 +116,7 @@ Partial Public Class frm_Usuarios_Acessos
                     CnBanco.Execute(sSQL)
                 ' The "Arquivos" tab is backed by dgv_Acessos_Exportacao.
                 Case "Arquivos"
-                    If Not dgv_Acessos_Exportacao.RowCount > 0 Then Exit Sub
+                    If Not dgv_Acessos_Exportacao.RowCount > 0 Then Loading_Fim(False) : Exit Sub
                     For X = 0 To dgv_Acessos_Exportacao.RowCount - 1
                         sSQL += "UPDATE DBO.TBL_USUARIOS_PERMISSOES" +
                                                             " SET X_OCULTA_PESQUISA = 1" +
@@ -125,7 +125,7 @@ Partial Public Class frm_Usuarios_Acessos
                     Next
                     CnBanco.Execute(sSQL)
                 Case "CT-e"
-                    If Not dgv_Acessos_CTE.RowCount > 0 Then Exit Sub
+                    If Not dgv_Acessos_CTE.RowCount > 0 Then Loading_Fim(False) : Exit Sub
                     For X = 0 To dgv_Acessos_CTE.RowCount - 1
                         sSQL += "UPDATE DBO.TBL_USUARIOS_PERMISSOES" +
                                                             " SET X_OCULTA_PESQUISA = 1" +
@@ -135,7 +135,7 @@ Partial Public Class frm_Usuarios_Acessos
                     CnBanco.Execute(sSQL)
                 ' The "Cereais" tab is backed by dgv_Acessos_Agricola.
                 Case "Cereais"
-                    If Not dgv_Acessos_Agricola.RowCount > 0 Then Exit Sub
+                    If Not dgv_Acessos_Agricola.RowCount > 0 Then Loading_Fim(False) : Exit Sub
                     For X = 0 To dgv_Acessos_Agricola.RowCount - 1
                         sSQL += "UPDATE DBO.TBL_USUARIOS_PERMISSOES" +
                                                             " SET X_OCULTA_PESQUISA = 1" +
