@@ -17,7 +17,7 @@ Partial Public Class frm_Usuarios_Acessos
 
             Select Case tab_Acessos.SelectedTab.Text
                 Case Is = "Ajuda"
-                    If dgv_Acessos_Ajuda.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Ajuda.RowCount <= 0 Then Loading_Fim() : Exit Sub
                     For Contador = 0 To dgv_Acessos_Ajuda.RowCount - 1
                         If dgv_Acessos_Ajuda.RowCount <= 0 Then Exit Sub
                         SqlStr = SqlStr & "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_METODO = 1 WHERE CD_FORMULARIO = " & dgv_Acessos_Ajuda.Rows(Contador).Cells(0).Value & " AND CD_CODUSUARIO = " & frm_Usuarios.lbl_Cod.Text & vbNewLine
@@ -25,7 +25,7 @@ Partial Public Class frm_Usuarios_Acessos
                     ConexaoBd.CnBanco.Execute(SqlStr)
 
                 Case Is = "Faturamento"
-                    If dgv_Acessos_Faturamento.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Faturamento.RowCount <= 0 Then Loading_Fim() : Exit Sub
                     For Contador = 0 To dgv_Acessos_Faturamento.RowCount - 1
                         If dgv_Acessos_Faturamento.RowCount <= 0 Then Exit Sub
                         SqlStr = SqlStr & "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_METODO = 1 WHERE CD_FORMULARIO = " & dgv_Acessos_Faturamento.Rows(Contador).Cells(0).Value & " AND CD_CODUSUARIO = " & frm_Usuarios.lbl_Cod.Text & vbNewLine
@@ -33,70 +33,70 @@ Partial Public Class frm_Usuarios_Acessos
                     ConexaoBd.CnBanco.Execute(SqlStr)
 
                 Case Is = "Financeiro"
-                    If dgv_Acessos_Financeiro.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Financeiro.RowCount <= 0 Then Loading_Fim() : Exit Sub
                     For Contador = 0 To dgv_Acessos_Financeiro.RowCount - 1
                         SqlStr = SqlStr & "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_METODO = 1 WHERE CD_FORMULARIO = " & dgv_Acessos_Financeiro.Rows(Contador).Cells(0).Value & " AND CD_CODUSUARIO = " & frm_Usuarios.lbl_Cod.Text & vbNewLine
                     Next
                     ConexaoBd.CnBanco.Execute(SqlStr)
 
                 Case Is = "Estoque"
-                    If dgv_Acessos_Estoque.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Estoque.RowCount <= 0 Then Loading_Fim() : Exit Sub
                     For Contador = 0 To dgv_Acessos_Estoque.RowCount - 1
                         SqlStr = SqlStr & "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_METODO = 1 WHERE CD_FORMULARIO = " & dgv_Acessos_Estoque.Rows(Contador).Cells(0).Value & " AND CD_CODUSUARIO = " & frm_Usuarios.lbl_Cod.Text & vbNewLine
                     Next
                     ConexaoBd.CnBanco.Execute(SqlStr)
 
                 Case Is = "Compras"
-                    If dgv_Acessos_Compras.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Compras.RowCount <= 0 Then Loading_Fim() : Exit Sub
                     For Contador = 0 To dgv_Acessos_Compras.RowCount - 1
                         SqlStr = SqlStr & "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_METODO = 1 WHERE CD_FORMULARIO = " & dgv_Acessos_Compras.Rows(Contador).Cells(0).Value & " AND CD_CODUSUARIO = " & frm_Usuarios.lbl_Cod.Text & vbNewLine
                     Next
                     ConexaoBd.CnBanco.Execute(SqlStr)
 
                 Case Is = "Gerenciador Empresa"
-                    If dgv_Acessos_Gerenciador.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Gerenciador.RowCount <= 0 Then Loading_Fim() : Exit Sub
                     For Contador = 0 To dgv_Acessos_Gerenciador.RowCount - 1
                         SqlStr = SqlStr & "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_METODO = 1 WHERE CD_FORMULARIO = " & dgv_Acessos_Gerenciador.Rows(Contador).Cells(0).Value & " AND CD_CODUSUARIO = " & frm_Usuarios.lbl_Cod.Text & vbNewLine
                     Next
                     ConexaoBd.CnBanco.Execute(SqlStr)
 
                 Case Is = "Contabilidade"
-                    If dgv_Acessos_Contabilidade.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Contabilidade.RowCount <= 0 Then Loading_Fim() : Exit Sub
                     For Contador = 0 To dgv_Acessos_Contabilidade.RowCount - 1
                         SqlStr = SqlStr & "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_METODO = 1 WHERE CD_FORMULARIO = " & dgv_Acessos_Contabilidade.Rows(Contador).Cells(0).Value & " AND CD_CODUSUARIO = " & frm_Usuarios.lbl_Cod.Text & vbNewLine
                     Next
                     ConexaoBd.CnBanco.Execute(SqlStr)
 
                 Case Is = "NF-e"
-                    If dgv_Acessos_NFE.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_NFE.RowCount <= 0 Then Loading_Fim() : Exit Sub
                     For Contador = 0 To dgv_Acessos_NFE.RowCount - 1
                         SqlStr = SqlStr & "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_METODO = 1 WHERE CD_FORMULARIO = " & dgv_Acessos_NFE.Rows(Contador).Cells(0).Value & " AND CD_CODUSUARIO = " & frm_Usuarios.lbl_Cod.Text & vbNewLine
                     Next
                     ConexaoBd.CnBanco.Execute(SqlStr)
 
                 Case Is = "Administração"
-                    If dgv_Acessos_Administracao.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Administracao.RowCount <= 0 Then Loading_Fim() : Exit Sub
                     For Contador = 0 To dgv_Acessos_Administracao.RowCount - 1
                         SqlStr = SqlStr & "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_METODO = 1 WHERE CD_FORMULARIO = " & dgv_Acessos_Administracao.Rows(Contador).Cells(0).Value & " AND CD_CODUSUARIO = " & frm_Usuarios.lbl_Cod.Text & vbNewLine
                     Next
                     ConexaoBd.CnBanco.Execute(SqlStr)
 
                 Case Is = "Arquivos"
-                    If dgv_Acessos_Exportacao.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Exportacao.RowCount <= 0 Then Loading_Fim() : Exit Sub
                     For Contador = 0 To dgv_Acessos_Exportacao.RowCount - 1
                         SqlStr = SqlStr & "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_METODO = 1 WHERE CD_FORMULARIO = " & dgv_Acessos_Exportacao.Rows(Contador).Cells(0).Value & " AND CD_CODUSUARIO = " & frm_Usuarios.lbl_Cod.Text & vbNewLine
                     Next
                     ConexaoBd.CnBanco.Execute(SqlStr)
 
                 Case Is = "CT-e"
-                    If dgv_Acessos_CTE.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_CTE.RowCount <= 0 Then Loading_Fim() : Exit Sub
                     For Contador = 0 To dgv_Acessos_CTE.RowCount - 1
                         SqlStr = SqlStr & "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_METODO = 1 WHERE CD_FORMULARIO = " & dgv_Acessos_CTE.Rows(Contador).Cells(0).Value & " AND CD_CODUSUARIO = " & frm_Usuarios.lbl_Cod.Text & vbNewLine
                     Next
                     ConexaoBd.CnBanco.Execute(SqlStr)
 
                 Case Is = "Cereais"
-                    If dgv_Acessos_Agricola.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Agricola.RowCount <= 0 Then Loading_Fim() : Exit Sub
                     For Contador = 0 To dgv_Acessos_Agricola.RowCount - 1
                         SqlStr = SqlStr & "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_METODO = 1 WHERE CD_FORMULARIO = " & dgv_Acessos_Agricola.Rows(Contador).Cells(0).Value & " AND CD_CODUSUARIO = " & frm_Usuarios.lbl_Cod.Text & vbNewLine
                     Next
@@ -248,6 +248,7 @@ Partial Public Class frm_Usuarios_Acessos
         ByVal e As DataGridViewEditingControlShowingEventArgs)
         Dim dataGridView As DataGridView
         dataGridView = CType(sender, DataGridView)
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros
         If dataGridView.CurrentCell.ColumnIndex = 9 Then
             ' Adiciona manipulador de evento com KeyPress assim podemos proibir letras
             AddHandler e.Control.KeyPress, AddressOf Grid_Numeros
@@ -258,6 +259,7 @@ Partial Public Class frm_Usuarios_Acessos
         ByVal e As DataGridViewEditingControlShowingEventArgs)
         Dim dataGridView As DataGridView
         dataGridView = CType(sender, DataGridView)
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros
         If dataGridView.CurrentCell.ColumnIndex = 9 Then
             ' Adiciona manipulador de evento com KeyPress assim podemos proibir letras
             AddHandler e.Control.KeyPress, AddressOf Grid_Numeros
@@ -268,6 +270,7 @@ Partial Public Class frm_Usuarios_Acessos
         ByVal e As DataGridViewEditingControlShowingEventArgs)
         Dim dataGridView As DataGridView
         dataGridView = CType(sender, DataGridView)
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros
         If dataGridView.CurrentCell.ColumnIndex = 9 Then
             ' Adiciona manipulador de evento com KeyPress assim podemos proibir letras
             AddHandler e.Control.KeyPress, AddressOf Grid_Numeros
