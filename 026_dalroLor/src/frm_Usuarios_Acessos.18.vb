@@ -332,7 +332,7 @@ Partial Public Class frm_Usuarios_Acessos
     Private Sub txt_Localizar_Texto_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Localizar_Texto.KeyPress
         ' The filter is rerun on every key press, so the grid follows the search text as the user
         ' types.
-        Localizar_Grid()
+        Me.BeginInvoke(New MethodInvoker(AddressOf Localizar_Grid))
     End Sub
 
     ''' <summary>
