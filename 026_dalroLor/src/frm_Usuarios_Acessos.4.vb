@@ -335,8 +335,9 @@ Partial Public Class frm_Usuarios_Acessos
                     If dgv_Empresas.RowCount = 0 Then
                         ' The write goes through the ADODB connection itself, while reads use a
                         ' new OleDb adapter built from the same connection string.
-                        CnBanco.Execute("INSERT INTO TBL_USUARIOS_ACESSOS_EMPRESAS (CD_EMPRESA, DS_EMPRESA, CD_USUARIO) SELECT CD_EMPRESA, DS_EMPRESA, " & frm_Usuarios.lbl_Cod.Text & " FROM DBO.TBL_EMPRESAS")
-                        Call Pesquisar()
+                        Dim Inseridos As Object = Nothing
+                        CnBanco.Execute("INSERT INTO TBL_USUARIOS_ACESSOS_EMPRESAS (CD_EMPRESA, DS_EMPRESA, CD_USUARIO) SELECT CD_EMPRESA, DS_EMPRESA, " & frm_Usuarios.lbl_Cod.Text & " FROM DBO.TBL_EMPRESAS", Inseridos)
+                        If CInt(Inseridos) > 0 Then Call Pesquisar()
                     Else
                         dgv_Empresas.Focus()
                     End If
@@ -358,8 +359,9 @@ Partial Public Class frm_Usuarios_Acessos
                         ' Same seeding as for companies: with no branch rows, every branch from
                         ' TBL_EMPRESAS_FILIAIS is copied in for this user before the search is
                         ' re-run.
-                        CnBanco.Execute("INSERT INTO DBO.TBL_USUARIOS_ACESSOS_FILIAIS (CD_FILIAL, DS_FILIAL, CD_USUARIO) SELECT CD_FILIAL, DS_FILIAL, " & frm_Usuarios.lbl_Cod.Text & " FROM DBO.TBL_EMPRESAS_FILIAIS")
-                        Call Pesquisar()
+                        Dim Inseridos As Object = Nothing
+                        CnBanco.Execute("INSERT INTO DBO.TBL_USUARIOS_ACESSOS_FILIAIS (CD_FILIAL, DS_FILIAL, CD_USUARIO) SELECT CD_FILIAL, DS_FILIAL, " & frm_Usuarios.lbl_Cod.Text & " FROM DBO.TBL_EMPRESAS_FILIAIS", Inseridos)
+                        If CInt(Inseridos) > 0 Then Call Pesquisar()
                     Else
                         dgv_Filial.Focus()
                     End If
@@ -394,9 +396,8 @@ Partial Public Class frm_Usuarios_Acessos
 
             st_Pesquisa.Text = "Pronto."
         Catch ex As Exception
-            ' Any failure in the search is reported with the method name. Loading_Fim and the
-            ' "Pronto." status are then not reached, so the waiting state set at the start stays
-            ' in place.
+            ' Any failure in the search is reported with the method name; Trata_Erros ends the
+            ' waiting state set at the start.
             Call Trata_Erros(ex.Message & Chr(13) & Chr(10) & _
                              "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
 
