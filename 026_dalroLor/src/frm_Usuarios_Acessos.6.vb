@@ -2,8 +2,12 @@ Partial Class frm_Usuarios_Acessos
     Inherits System.Windows.Forms.Form
 
     Private Sub btn_Salvar_Click(sender As Object, e As EventArgs) Handles btn_Salvar.Click
+        Dim Transacao_Aberta As Boolean = False
         Try
             Loading_Inicia(False)
+
+            CnBanco.BeginTrans()
+            Transacao_Aberta = True
 
             Select Case tab_Acessos.SelectedTab.Text
 
@@ -404,12 +408,16 @@ Partial Class frm_Usuarios_Acessos
 
             End If
 
+            CnBanco.CommitTrans()
+            Transacao_Aberta = False
+
             Loading_Fim(False)
             MsgBox("DADOS ATUALIZADOS COM SUCESSO!", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, My.Application.Info.Title)
 
             Me.Close()
 
         Catch ex As Exception
+            If Transacao_Aberta Then CnBanco.RollbackTrans()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
         End Try
     End Sub
