@@ -58,7 +58,7 @@ Partial Public Class frm_Usuarios_Acessos
                 Case "Ajuda"
                     ' An empty grid leaves the method before any SQL runs, so there is no success
                     ' message and no reload.
-                    If dgv_Acessos_Ajuda.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Ajuda.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
                     For i = 0 To dgv_Acessos_Ajuda.RowCount - 1
                         If dgv_Acessos_Ajuda.RowCount <= 0 Then Exit Sub
                         ' This builds one UPDATE per grid row and joins them with line breaks into
@@ -86,7 +86,7 @@ Partial Public Class frm_Usuarios_Acessos
 
                     'PROGRAMA > FATURAMENTO
                 Case "Faturamento"
-                    If dgv_Acessos_Faturamento.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Faturamento.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
                     For i = 0 To dgv_Acessos_Faturamento.RowCount - 1
                         If dgv_Acessos_Faturamento.RowCount <= 0 Then Exit Sub
                         Query = Query & "UPDATE DBO.TBL_USUARIOS_PERMISSOES " _
@@ -107,7 +107,7 @@ Partial Public Class frm_Usuarios_Acessos
 
                     'PROGRAMA > FINANCEIRO
                 Case "Financeiro"
-                    If dgv_Acessos_Financeiro.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Financeiro.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
                     For i = 0 To dgv_Acessos_Financeiro.RowCount - 1
                         Query = Query & "UPDATE DBO.TBL_USUARIOS_PERMISSOES " _
                                       & "SET X_ACESSO = 1, " _
@@ -125,7 +125,7 @@ Partial Public Class frm_Usuarios_Acessos
 
                     'PROGRAMA > ESTOQUE
                 Case "Estoque"
-                    If dgv_Acessos_Estoque.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Estoque.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
                     For i = 0 To dgv_Acessos_Estoque.RowCount - 1
                         Query = Query & "UPDATE DBO.TBL_USUARIOS_PERMISSOES " _
                                       & "SET X_ACESSO = 1, " _
@@ -143,7 +143,7 @@ Partial Public Class frm_Usuarios_Acessos
 
                     'PROGRAMA > COMPRAS
                 Case "Compras"
-                    If dgv_Acessos_Compras.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Compras.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
                     For i = 0 To dgv_Acessos_Compras.RowCount - 1
                         Query = Query & "UPDATE DBO.TBL_USUARIOS_PERMISSOES " _
                                       & "SET X_ACESSO = 1, " _
@@ -161,7 +161,7 @@ Partial Public Class frm_Usuarios_Acessos
 
                     'PROGRAMA > GERENCIADOR
                 Case "Gerenciador Empresa"
-                    If dgv_Acessos_Gerenciador.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Gerenciador.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
                     For i = 0 To dgv_Acessos_Gerenciador.RowCount - 1
                         Query = Query & "UPDATE DBO.TBL_USUARIOS_PERMISSOES " _
                                       & "SET X_ACESSO = 1, " _
@@ -179,7 +179,7 @@ Partial Public Class frm_Usuarios_Acessos
 
                     'PROGRAMA > CONTABILIDADE
                 Case "Contabilidade"
-                    If dgv_Acessos_Contabilidade.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Contabilidade.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
                     For i = 0 To dgv_Acessos_Contabilidade.RowCount - 1
                         Query = Query & "UPDATE DBO.TBL_USUARIOS_PERMISSOES " _
                                       & "SET X_ACESSO = 1, " _
@@ -197,7 +197,7 @@ Partial Public Class frm_Usuarios_Acessos
 
                     'PROGRAMA > N-FE
                 Case "NF-e"
-                    If dgv_Acessos_NFE.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_NFE.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
                     For i = 0 To dgv_Acessos_NFE.RowCount - 1
                         Query = Query & "UPDATE DBO.TBL_USUARIOS_PERMISSOES " _
                                       & "SET X_ACESSO = 1, " _
@@ -215,7 +215,7 @@ Partial Public Class frm_Usuarios_Acessos
 
                     'PROGRAMA > ADMIN
                 Case "Administração"
-                    If dgv_Acessos_Administracao.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Administracao.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
                     For i = 0 To dgv_Acessos_Administracao.RowCount - 1
                         Query = Query & "UPDATE DBO.TBL_USUARIOS_PERMISSOES " _
                                       & "SET X_ACESSO = 1, " _
@@ -235,7 +235,7 @@ Partial Public Class frm_Usuarios_Acessos
 
                     'PROGRAMA > ARQUIVOS
                 Case "Arquivos"
-                    If dgv_Acessos_Exportacao.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Exportacao.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
                     For i = 0 To dgv_Acessos_Exportacao.RowCount - 1
                         Query = Query & "UPDATE DBO.TBL_USUARIOS_PERMISSOES " _
                                       & "SET X_ACESSO = 1, " _
@@ -253,7 +253,7 @@ Partial Public Class frm_Usuarios_Acessos
 
                     'PROGRAMA > CT-E
                 Case "CT-e"
-                    If dgv_Acessos_CTE.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_CTE.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
                     For i = 0 To dgv_Acessos_CTE.RowCount - 1
                         Query = Query & "UPDATE DBO.TBL_USUARIOS_PERMISSOES " _
                                       & "SET X_ACESSO = 1, " _
@@ -271,7 +271,7 @@ Partial Public Class frm_Usuarios_Acessos
 
                     'PROGRAMA > AGRICOLA
                 Case "Cereais"
-                    If dgv_Acessos_Agricola.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Agricola.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
                     For i = 0 To dgv_Acessos_Agricola.RowCount - 1
                         Query = Query & "UPDATE DBO.TBL_USUARIOS_PERMISSOES " _
                                       & "SET X_ACESSO = 1, " _
