@@ -27,7 +27,7 @@ Partial Public Class frm_Usuarios_Acessos
                 Case "Ajuda"
                     ' With an empty grid there is nothing to revoke, and the method leaves without
                     ' a message or a reload.
-                    If dgv_Acessos_Ajuda.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Ajuda.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
                     For i = 0 To dgv_Acessos_Ajuda.RowCount - 1
                         If dgv_Acessos_Ajuda.RowCount <= 0 Then Exit Sub
                         ' Each row adds one UPDATE ending in a line break, so all rows go to the
@@ -42,7 +42,7 @@ Partial Public Class frm_Usuarios_Acessos
                     ConexaoBd.CnBanco.Execute(STR_SQL)
 
                 Case "Faturamento"
-                    If dgv_Acessos_Faturamento.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Faturamento.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
                     For i = 0 To dgv_Acessos_Faturamento.RowCount - 1
                         If dgv_Acessos_Faturamento.RowCount <= 0 Then Exit Sub
                         STR_SQL &= "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_ACESSO = 0, X_VISUALIZAR = 0, X_INCLUIR = 0, X_ALTERAR = 0, X_EXCLUIR = 0, X_OCULTA_PESQUISA = 0, X_METODO = 0, X_HABILITA_CAMPOS = 0 WHERE CD_FORMULARIO = " & Val(dgv_Acessos_Faturamento.Rows(i).Cells(0).Value) & " AND CD_CODUSUARIO = " & Val(frm_Usuarios.lbl_Cod.Text) & vbCrLf
@@ -50,49 +50,49 @@ Partial Public Class frm_Usuarios_Acessos
                     ConexaoBd.CnBanco.Execute(STR_SQL)
 
                 Case "Financeiro"
-                    If dgv_Acessos_Financeiro.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Financeiro.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
                     For i = 0 To dgv_Acessos_Financeiro.RowCount - 1
                         STR_SQL &= "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_ACESSO = 0, X_VISUALIZAR = 0, X_INCLUIR = 0, X_ALTERAR = 0, X_EXCLUIR = 0, X_OCULTA_PESQUISA = 0, X_METODO = 0, X_HABILITA_CAMPOS = 0 WHERE CD_FORMULARIO = " & Val(dgv_Acessos_Financeiro.Rows(i).Cells(0).Value) & " AND CD_CODUSUARIO = " & Val(frm_Usuarios.lbl_Cod.Text) & vbCrLf
                     Next
                     ConexaoBd.CnBanco.Execute(STR_SQL)
 
                 Case "Estoque"
-                    If dgv_Acessos_Estoque.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Estoque.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
                     For i = 0 To dgv_Acessos_Estoque.RowCount - 1
                         STR_SQL &= "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_ACESSO = 0, X_VISUALIZAR = 0, X_INCLUIR = 0, X_ALTERAR = 0, X_EXCLUIR = 0, X_OCULTA_PESQUISA = 0, X_METODO = 0, X_HABILITA_CAMPOS = 0 WHERE CD_FORMULARIO = " & Val(dgv_Acessos_Estoque.Rows(i).Cells(0).Value) & " AND CD_CODUSUARIO = " & Val(frm_Usuarios.lbl_Cod.Text) & vbCrLf
                     Next
                     ConexaoBd.CnBanco.Execute(STR_SQL)
 
                 Case "Compras"
-                    If dgv_Acessos_Compras.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Compras.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
                     For i = 0 To dgv_Acessos_Compras.RowCount - 1
                         STR_SQL &= "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_ACESSO = 0, X_VISUALIZAR = 0, X_INCLUIR = 0, X_ALTERAR = 0, X_EXCLUIR = 0, X_OCULTA_PESQUISA = 0, X_METODO = 0, X_HABILITA_CAMPOS = 0 WHERE CD_FORMULARIO = " & Val(dgv_Acessos_Compras.Rows(i).Cells(0).Value) & " AND CD_CODUSUARIO = " & Val(frm_Usuarios.lbl_Cod.Text) & vbCrLf
                     Next
                     ConexaoBd.CnBanco.Execute(STR_SQL)
 
                 Case "Gerenciador Empresa"
-                    If dgv_Acessos_Gerenciador.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Gerenciador.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
                     For i = 0 To dgv_Acessos_Gerenciador.RowCount - 1
                         STR_SQL &= "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_ACESSO = 0, X_VISUALIZAR = 0, X_INCLUIR = 0, X_ALTERAR = 0, X_EXCLUIR = 0, X_OCULTA_PESQUISA = 0, X_METODO = 0, X_HABILITA_CAMPOS = 0 WHERE CD_FORMULARIO = " & Val(dgv_Acessos_Gerenciador.Rows(i).Cells(0).Value) & " AND CD_CODUSUARIO = " & Val(frm_Usuarios.lbl_Cod.Text) & vbCrLf
                     Next
                     ConexaoBd.CnBanco.Execute(STR_SQL)
 
                 Case "Contabilidade"
-                    If dgv_Acessos_Contabilidade.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Contabilidade.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
                     For i = 0 To dgv_Acessos_Contabilidade.RowCount - 1
                         STR_SQL &= "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_ACESSO = 0, X_VISUALIZAR = 0, X_INCLUIR = 0, X_ALTERAR = 0, X_EXCLUIR = 0, X_OCULTA_PESQUISA = 0, X_METODO = 0, X_HABILITA_CAMPOS = 0 WHERE CD_FORMULARIO = " & Val(dgv_Acessos_Contabilidade.Rows(i).Cells(0).Value) & " AND CD_CODUSUARIO = " & Val(frm_Usuarios.lbl_Cod.Text) & vbCrLf
                     Next
                     ConexaoBd.CnBanco.Execute(STR_SQL)
 
                 Case "NF-e"
-                    If dgv_Acessos_NFE.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_NFE.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
                     For i = 0 To dgv_Acessos_NFE.RowCount - 1
                         STR_SQL &= "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_ACESSO = 0, X_VISUALIZAR = 0, X_INCLUIR = 0, X_ALTERAR = 0, X_EXCLUIR = 0, X_OCULTA_PESQUISA = 0, X_METODO = 0, X_HABILITA_CAMPOS = 0 WHERE CD_FORMULARIO = " & Val(dgv_Acessos_NFE.Rows(i).Cells(0).Value) & " AND CD_CODUSUARIO = " & Val(frm_Usuarios.lbl_Cod.Text) & vbCrLf
                     Next
                     ConexaoBd.CnBanco.Execute(STR_SQL)
 
                 Case "Administração"
-                    If dgv_Acessos_Administracao.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Administracao.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
                     For i = 0 To dgv_Acessos_Administracao.RowCount - 1
                         STR_SQL &= "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_ACESSO = 0, X_VISUALIZAR = 0, X_INCLUIR = 0, X_ALTERAR = 0, X_EXCLUIR = 0, X_OCULTA_PESQUISA = 0, X_METODO = 0, X_HABILITA_CAMPOS = 0 WHERE CD_FORMULARIO = " & Val(dgv_Acessos_Administracao.Rows(i).Cells(0).Value) & " AND CD_CODUSUARIO = " & Val(frm_Usuarios.lbl_Cod.Text) & vbCrLf
                     Next
@@ -101,14 +101,14 @@ Partial Public Class frm_Usuarios_Acessos
                 ' The "Arquivos" tab uses the Exportacao grid, so the caption and the grid name do
                 ' not match.
                 Case "Arquivos"
-                    If dgv_Acessos_Exportacao.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Exportacao.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
                     For i = 0 To dgv_Acessos_Exportacao.RowCount - 1
                         STR_SQL &= "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_ACESSO = 0, X_VISUALIZAR = 0, X_INCLUIR = 0, X_ALTERAR = 0, X_EXCLUIR = 0, X_OCULTA_PESQUISA = 0, X_METODO = 0, X_HABILITA_CAMPOS = 0 WHERE CD_FORMULARIO = " & Val(dgv_Acessos_Exportacao.Rows(i).Cells(0).Value) & " AND CD_CODUSUARIO = " & Val(frm_Usuarios.lbl_Cod.Text) & vbCrLf
                     Next
                     ConexaoBd.CnBanco.Execute(STR_SQL)
 
                 Case "CT-e"
-                    If dgv_Acessos_CTE.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_CTE.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
                     For i = 0 To dgv_Acessos_CTE.RowCount - 1
                         STR_SQL &= "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_ACESSO = 0, X_VISUALIZAR = 0, X_INCLUIR = 0, X_ALTERAR = 0, X_EXCLUIR = 0, X_OCULTA_PESQUISA = 0, X_METODO = 0, X_HABILITA_CAMPOS = 0 WHERE CD_FORMULARIO = " & Val(dgv_Acessos_CTE.Rows(i).Cells(0).Value) & " AND CD_CODUSUARIO = " & Val(frm_Usuarios.lbl_Cod.Text) & vbCrLf
                     Next
@@ -116,7 +116,7 @@ Partial Public Class frm_Usuarios_Acessos
 
                 ' The "Cereais" tab uses the Agricola grid.
                 Case "Cereais"
-                    If dgv_Acessos_Agricola.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Agricola.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
                     For i = 0 To dgv_Acessos_Agricola.RowCount - 1
                         STR_SQL &= "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_ACESSO = 0, X_VISUALIZAR = 0, X_INCLUIR = 0, X_ALTERAR = 0, X_EXCLUIR = 0, X_OCULTA_PESQUISA = 0, X_METODO = 0, X_HABILITA_CAMPOS = 0 WHERE CD_FORMULARIO = " & Val(dgv_Acessos_Agricola.Rows(i).Cells(0).Value) & " AND CD_CODUSUARIO = " & Val(frm_Usuarios.lbl_Cod.Text) & vbCrLf
                     Next
