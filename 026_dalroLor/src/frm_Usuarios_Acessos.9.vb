@@ -27,7 +27,7 @@ Partial Public Class frm_Usuarios_Acessos
                 Case "Ajuda"
                     ' An empty grid leaves the method before any database call, so no success
                     ' message appears.
-                    If dgv_Acessos_Ajuda.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Ajuda.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
                     For i = 0 To (dgv_Acessos_Ajuda.RowCount - 1)
                         If dgv_Acessos_Ajuda.RowCount <= 0 Then Exit Sub
 
@@ -42,7 +42,7 @@ Partial Public Class frm_Usuarios_Acessos
                     ' UPDATE lines joined by newlines, and Execute runs once.
                     CnBanco.Execute(Query)
                 Case "Faturamento"
-                    If dgv_Acessos_Faturamento.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Faturamento.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
                     For i = 0 To (dgv_Acessos_Faturamento.RowCount - 1)
                         If dgv_Acessos_Faturamento.RowCount <= 0 Then Exit Sub
 
@@ -51,63 +51,63 @@ Partial Public Class frm_Usuarios_Acessos
 
                     CnBanco.Execute(Query)
                 Case "Financeiro"
-                    If dgv_Acessos_Financeiro.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Financeiro.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
                     For i = 0 To (dgv_Acessos_Financeiro.RowCount - 1)
                         Query = Query & "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_ACESSO = 1 WHERE CD_FORMULARIO = " & CLng(dgv_Acessos_Financeiro.Rows(i).Cells(0).Value) & " AND CD_CODUSUARIO = " & CLng(frm_Usuarios.lbl_Cod.Text) & vbNewLine
                     Next
 
                     CnBanco.Execute(Query)
                 Case "Estoque"
-                    If dgv_Acessos_Estoque.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Estoque.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
                     For i = 0 To (dgv_Acessos_Estoque.RowCount - 1)
                         Query = Query & "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_ACESSO = 1 WHERE CD_FORMULARIO = " & CLng(dgv_Acessos_Estoque.Rows(i).Cells(0).Value) & " AND CD_CODUSUARIO = " & CLng(frm_Usuarios.lbl_Cod.Text) & vbNewLine
                     Next
 
                     CnBanco.Execute(Query)
                 Case "Compras"
-                    If dgv_Acessos_Compras.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Compras.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
                     For i = 0 To (dgv_Acessos_Compras.RowCount - 1)
                         Query = Query & "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_ACESSO = 1 WHERE CD_FORMULARIO = " & CLng(dgv_Acessos_Compras.Rows(i).Cells(0).Value) & " AND CD_CODUSUARIO = " & CLng(frm_Usuarios.lbl_Cod.Text) & vbNewLine
                     Next
 
                     CnBanco.Execute(Query)
                 Case "Gerenciador Empresa"
-                    If dgv_Acessos_Gerenciador.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Gerenciador.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
                     For i = 0 To (dgv_Acessos_Gerenciador.RowCount - 1)
                         Query = Query & "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_ACESSO = 1 WHERE CD_FORMULARIO = " & CLng(dgv_Acessos_Gerenciador.Rows(i).Cells(0).Value) & " AND CD_CODUSUARIO = " & CLng(frm_Usuarios.lbl_Cod.Text) & vbNewLine
                     Next
 
                     CnBanco.Execute(Query)
                 Case "Contabilidade"
-                    If dgv_Acessos_Contabilidade.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Contabilidade.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
                     For i = 0 To (dgv_Acessos_Contabilidade.RowCount - 1)
                         Query = Query & "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_ACESSO = 1 WHERE CD_FORMULARIO = " & CLng(dgv_Acessos_Contabilidade.Rows(i).Cells(0).Value) & " AND CD_CODUSUARIO = " & CLng(frm_Usuarios.lbl_Cod.Text) & vbNewLine
                     Next
 
                     CnBanco.Execute(Query)
                 Case "NF-e"
-                    If dgv_Acessos_NFE.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_NFE.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
                     For i = 0 To (dgv_Acessos_NFE.RowCount - 1)
                         Query = Query & "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_ACESSO = 1 WHERE CD_FORMULARIO = " & CLng(dgv_Acessos_NFE.Rows(i).Cells(0).Value) & " AND CD_CODUSUARIO = " & CLng(frm_Usuarios.lbl_Cod.Text) & vbNewLine
                     Next
 
                     CnBanco.Execute(Query)
                 Case "Administração"
-                    If dgv_Acessos_Administracao.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Administracao.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
                     For i = 0 To (dgv_Acessos_Administracao.RowCount - 1)
                         Query = Query & "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_ACESSO = 1 WHERE CD_FORMULARIO = " & CLng(dgv_Acessos_Administracao.Rows(i).Cells(0).Value) & " AND CD_CODUSUARIO = " & CLng(frm_Usuarios.lbl_Cod.Text) & vbNewLine
                     Next
 
                     CnBanco.Execute(Query)
                 Case "Arquivos"
-                    If dgv_Acessos_Exportacao.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Exportacao.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
                     For i = 0 To (dgv_Acessos_Exportacao.RowCount - 1)
                         Query = Query & "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_ACESSO = 1 WHERE CD_FORMULARIO = " & CLng(dgv_Acessos_Exportacao.Rows(i).Cells(0).Value) & " AND CD_CODUSUARIO = " & CLng(frm_Usuarios.lbl_Cod.Text) & vbNewLine
                     Next
 
                     CnBanco.Execute(Query)
                 Case "CT-e"
-                    If dgv_Acessos_CTE.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_CTE.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
                     For i = 0 To (dgv_Acessos_CTE.RowCount - 1)
                         Query = Query & "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_ACESSO = 1 WHERE CD_FORMULARIO = " & CLng(dgv_Acessos_CTE.Rows(i).Cells(0).Value) & " AND CD_CODUSUARIO = " & CLng(frm_Usuarios.lbl_Cod.Text) & vbNewLine
                     Next
@@ -115,7 +115,7 @@ Partial Public Class frm_Usuarios_Acessos
                     CnBanco.Execute(Query)
 
                 Case "Cereais"
-                    If dgv_Acessos_Agricola.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Agricola.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
                     For i = 0 To (dgv_Acessos_Agricola.RowCount - 1)
                         Query = Query & "UPDATE DBO.TBL_USUARIOS_PERMISSOES SET X_ACESSO = 1 WHERE CD_FORMULARIO = " & CLng(dgv_Acessos_Agricola.Rows(i).Cells(0).Value) & " AND CD_CODUSUARIO = " & CLng(frm_Usuarios.lbl_Cod.Text) & vbNewLine
                     Next
