@@ -30,7 +30,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                 Case "Ajuda"
                     ' With an empty grid the method returns here, so nothing is written and no
                     ' success message or refresh happens.
-                    If dgv_Acessos_Ajuda.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Ajuda.RowCount <= 0 Then Call Loading_Fim(False) : Exit Sub
                     For ii = 0 To dgv_Acessos_Ajuda.RowCount - 1
                         If dgv_Acessos_Ajuda.RowCount <= 0 Then Exit Sub
 
@@ -56,7 +56,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                 ' This Case and each one below repeats the same pattern with its own grid. A
                 ' change to the UPDATE text has to be made in every Case.
                 Case "Faturamento"
-                    If dgv_Acessos_Faturamento.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Faturamento.RowCount <= 0 Then Call Loading_Fim(False) : Exit Sub
                     For ii = 0 To dgv_Acessos_Faturamento.RowCount - 1
                         If dgv_Acessos_Faturamento.RowCount <= 0 Then Exit Sub
 
@@ -73,7 +73,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                 Case "Financeiro"
                     ' From this Case on there is no inner row-count check. Only the check before
                     ' the loop guards these grids.
-                    If dgv_Acessos_Financeiro.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Financeiro.RowCount <= 0 Then Call Loading_Fim(False) : Exit Sub
                     For ii = 0 To dgv_Acessos_Financeiro.RowCount - 1
                         Sql = Sql & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS " & _
                                     "SET X_VISUALIZAR" & _
@@ -86,7 +86,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                     Next
                     ConexaoBd.CnBanco.Execute(Sql)
                 Case "Estoque"
-                    If dgv_Acessos_Estoque.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Estoque.RowCount <= 0 Then Call Loading_Fim(False) : Exit Sub
                     For ii = 0 To dgv_Acessos_Estoque.RowCount - 1
                         Sql = Sql & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS " & _
                                     "SET X_VISUALIZAR" & _
@@ -99,7 +99,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                     Next
                     ConexaoBd.CnBanco.Execute(Sql)
                 Case "Compras"
-                    If dgv_Acessos_Compras.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Compras.RowCount <= 0 Then Call Loading_Fim(False) : Exit Sub
                     For ii = 0 To dgv_Acessos_Compras.RowCount - 1
                         Sql = Sql & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS " & _
                                     "SET X_VISUALIZAR" & _
@@ -112,7 +112,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                     Next
                     ConexaoBd.CnBanco.Execute(Sql)
                 Case "Gerenciador Empresa"
-                    If dgv_Acessos_Gerenciador.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Gerenciador.RowCount <= 0 Then Call Loading_Fim(False) : Exit Sub
                     For ii = 0 To dgv_Acessos_Gerenciador.RowCount - 1
                         Sql = Sql & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS " & _
                                     "SET X_VISUALIZAR" & _
@@ -125,7 +125,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                     Next
                     ConexaoBd.CnBanco.Execute(Sql)
                 Case "Contabilidade"
-                    If dgv_Acessos_Contabilidade.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Contabilidade.RowCount <= 0 Then Call Loading_Fim(False) : Exit Sub
                     For ii = 0 To dgv_Acessos_Contabilidade.RowCount - 1
                         Sql = Sql & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS " & _
                                     "SET X_VISUALIZAR" & _
@@ -138,7 +138,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                     Next
                     ConexaoBd.CnBanco.Execute(Sql)
                 Case "NF-e"
-                    If dgv_Acessos_NFE.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_NFE.RowCount <= 0 Then Call Loading_Fim(False) : Exit Sub
                     For ii = 0 To dgv_Acessos_NFE.RowCount - 1
                         Sql = Sql & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS " & _
                                     "SET X_VISUALIZAR" & _
@@ -151,7 +151,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                     Next
                     ConexaoBd.CnBanco.Execute(Sql)
                 Case "Administração"
-                    If dgv_Acessos_Administracao.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Administracao.RowCount <= 0 Then Call Loading_Fim(False) : Exit Sub
                     For ii = 0 To dgv_Acessos_Administracao.RowCount - 1
                         Sql = Sql & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS " & _
                                     "SET X_VISUALIZAR" & _
@@ -164,7 +164,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                     Next
                     ConexaoBd.CnBanco.Execute(Sql)
                 Case "Arquivos"
-                    If dgv_Acessos_Exportacao.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Exportacao.RowCount <= 0 Then Call Loading_Fim(False) : Exit Sub
                     For ii = 0 To dgv_Acessos_Exportacao.RowCount - 1
                         Sql = Sql & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS " & _
                                     "SET X_VISUALIZAR" & _
@@ -177,7 +177,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                     Next
                     ConexaoBd.CnBanco.Execute(Sql)
                 Case "CT-e"
-                    If dgv_Acessos_CTE.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_CTE.RowCount <= 0 Then Call Loading_Fim(False) : Exit Sub
                     For ii = 0 To dgv_Acessos_CTE.RowCount - 1
                         Sql = Sql & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS " & _
                                     "SET X_VISUALIZAR" & _
@@ -190,7 +190,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                     Next
                     ConexaoBd.CnBanco.Execute(Sql)
                 Case "Cereais"
-                    If dgv_Acessos_Agricola.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Agricola.RowCount <= 0 Then Call Loading_Fim(False) : Exit Sub
                     For ii = 0 To dgv_Acessos_Agricola.RowCount - 1
                         Sql = Sql & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS " & _
                                     "SET X_VISUALIZAR" & _
