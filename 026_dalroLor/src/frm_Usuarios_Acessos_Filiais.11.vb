@@ -31,7 +31,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                 Case "Ajuda"
 
                     ' An empty grid returns here, before any SQL is built or executed.
-                    If dgv_Acessos_Ajuda.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Ajuda.RowCount <= 0 Then Call Loading_Fim(False) : Exit Sub
 
                     For I = 0 To dgv_Acessos_Ajuda.RowCount - 1
 
@@ -49,7 +49,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                 Case "Faturamento"
 
-                    If dgv_Acessos_Faturamento.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Faturamento.RowCount <= 0 Then Call Loading_Fim(False) : Exit Sub
                     For I = 0 To dgv_Acessos_Faturamento.RowCount - 1
 
                         If dgv_Acessos_Faturamento.RowCount <= 0 Then Exit Sub
@@ -61,7 +61,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                 Case "Financeiro"
 
-                    If dgv_Acessos_Financeiro.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Financeiro.RowCount <= 0 Then Call Loading_Fim(False) : Exit Sub
                     For I = 0 To dgv_Acessos_Financeiro.RowCount - 1
 
                         Cmd = Cmd & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS SET X_INCLUIR = 1 WHERE CD_FORMULARIO = " _
@@ -72,7 +72,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                 Case "Estoque"
 
-                    If dgv_Acessos_Estoque.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Estoque.RowCount <= 0 Then Call Loading_Fim(False) : Exit Sub
                     For I = 0 To dgv_Acessos_Estoque.RowCount - 1
 
                         Cmd = Cmd & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS SET X_INCLUIR = 1 WHERE CD_FORMULARIO = " _
@@ -83,7 +83,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                 Case "Compras"
 
-                    If dgv_Acessos_Compras.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Compras.RowCount <= 0 Then Call Loading_Fim(False) : Exit Sub
                     For I = 0 To dgv_Acessos_Compras.RowCount - 1
 
                         Cmd = Cmd & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS SET X_INCLUIR = 1 WHERE CD_FORMULARIO = " _
@@ -95,7 +95,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                 ' The caption "Gerenciador Empresa" is backed by dgv_Acessos_Gerenciador.
                 Case "Gerenciador Empresa"
 
-                    If dgv_Acessos_Gerenciador.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Gerenciador.RowCount <= 0 Then Call Loading_Fim(False) : Exit Sub
                     For I = 0 To dgv_Acessos_Gerenciador.RowCount - 1
 
                         Cmd = Cmd & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS SET X_INCLUIR = 1 WHERE CD_FORMULARIO = " _
@@ -106,7 +106,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                 Case "Contabilidade"
 
-                    If dgv_Acessos_Contabilidade.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Contabilidade.RowCount <= 0 Then Call Loading_Fim(False) : Exit Sub
                     For I = 0 To dgv_Acessos_Contabilidade.RowCount - 1
 
                         Cmd = Cmd & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS SET X_INCLUIR = 1 WHERE CD_FORMULARIO = " _
@@ -118,7 +118,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                 Case "NF-e"
 
-                    If dgv_Acessos_NFE.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_NFE.RowCount <= 0 Then Call Loading_Fim(False) : Exit Sub
                     For I = 0 To dgv_Acessos_NFE.RowCount - 1
 
                         Cmd = Cmd & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS SET X_INCLUIR = 1 WHERE CD_FORMULARIO = " _
@@ -129,7 +129,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                 Case "Administração"
 
-                    If dgv_Acessos_Administracao.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Administracao.RowCount <= 0 Then Call Loading_Fim(False) : Exit Sub
                     For I = 0 To dgv_Acessos_Administracao.RowCount - 1
 
                         Cmd = Cmd & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS SET X_INCLUIR = 1 WHERE CD_FORMULARIO = " _
@@ -141,7 +141,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                 ' The caption "Arquivos" is backed by dgv_Acessos_Exportacao.
                 Case "Arquivos"
 
-                    If dgv_Acessos_Exportacao.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Exportacao.RowCount <= 0 Then Call Loading_Fim(False) : Exit Sub
                     For I = 0 To dgv_Acessos_Exportacao.RowCount - 1
 
                         Cmd = Cmd & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS SET X_INCLUIR = 1 WHERE CD_FORMULARIO = " _
@@ -152,7 +152,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                 Case "CT-e"
 
-                    If dgv_Acessos_CTE.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_CTE.RowCount <= 0 Then Call Loading_Fim(False) : Exit Sub
                     For I = 0 To dgv_Acessos_CTE.RowCount - 1
 
                         Cmd = Cmd & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS SET X_INCLUIR = 1 WHERE CD_FORMULARIO = " _
@@ -164,7 +164,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                 ' The caption "Cereais" is backed by dgv_Acessos_Agricola.
                 Case "Cereais"
 
-                    If dgv_Acessos_Agricola.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Agricola.RowCount <= 0 Then Call Loading_Fim(False) : Exit Sub
                     For I = 0 To dgv_Acessos_Agricola.RowCount - 1
 
                         Cmd = Cmd & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS SET X_INCLUIR = 1 WHERE CD_FORMULARIO = " _
