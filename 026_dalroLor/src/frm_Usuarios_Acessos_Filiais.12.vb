@@ -26,6 +26,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                     ' An empty grid leaves the method with no statement sent and no message shown.
                     If dgv_Acessos_Ajuda.RowCount <= 0 Then
+                        Call Loading_Fim(False)
                         Exit Sub
                     End If
                     For ilinha = 0 To dgv_Acessos_Ajuda.RowCount - 1
@@ -43,6 +44,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                 Case "Faturamento"
 
                     If dgv_Acessos_Faturamento.RowCount <= 0 Then
+                        Call Loading_Fim(False)
                         Exit Sub
                     End If
                     For ilinha = 0 To dgv_Acessos_Faturamento.RowCount - 1
@@ -55,6 +57,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                 Case "Financeiro"
 
                     If dgv_Acessos_Financeiro.RowCount <= 0 Then
+                        Call Loading_Fim(False)
                         Exit Sub
                     End If
                     For ilinha = 0 To dgv_Acessos_Financeiro.RowCount - 1
@@ -64,6 +67,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                 Case "Estoque"
 
                     If dgv_Acessos_Estoque.RowCount <= 0 Then
+                        Call Loading_Fim(False)
                         Exit Sub
                     End If
                     For ilinha = 0 To dgv_Acessos_Estoque.RowCount - 1
@@ -73,6 +77,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                 Case "Compras"
 
                     If dgv_Acessos_Compras.RowCount <= 0 Then
+                        Call Loading_Fim(False)
                         Exit Sub
                     End If
                     For ilinha = 0 To dgv_Acessos_Compras.RowCount - 1
@@ -82,6 +87,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                 Case "Gerenciador Empresa"
 
                     If dgv_Acessos_Gerenciador.RowCount <= 0 Then
+                        Call Loading_Fim(False)
                         Exit Sub
                     End If
                     For ilinha = 0 To dgv_Acessos_Gerenciador.RowCount - 1
@@ -91,6 +97,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                 Case "Contabilidade"
 
                     If dgv_Acessos_Contabilidade.RowCount <= 0 Then
+                        Call Loading_Fim(False)
                         Exit Sub
                     End If
                     For ilinha = 0 To dgv_Acessos_Contabilidade.RowCount - 1
@@ -100,6 +107,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                 Case "NF-e"
 
                     If dgv_Acessos_NFE.RowCount <= 0 Then
+                        Call Loading_Fim(False)
                         Exit Sub
                     End If
                     For ilinha = 0 To dgv_Acessos_NFE.RowCount - 1
@@ -109,6 +117,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                 Case "Administração"
 
                     If dgv_Acessos_Administracao.RowCount <= 0 Then
+                        Call Loading_Fim(False)
                         Exit Sub
                     End If
                     For ilinha = 0 To dgv_Acessos_Administracao.RowCount - 1
@@ -120,6 +129,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                 Case "Arquivos"
 
                     If dgv_Acessos_Exportacao.RowCount <= 0 Then
+                        Call Loading_Fim(False)
                         Exit Sub
                     End If
                     For ilinha = 0 To dgv_Acessos_Exportacao.RowCount - 1
@@ -129,6 +139,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                 Case "CT-e"
 
                     If dgv_Acessos_CTE.RowCount <= 0 Then
+                        Call Loading_Fim(False)
                         Exit Sub
                     End If
                     For ilinha = 0 To dgv_Acessos_CTE.RowCount - 1
@@ -139,6 +150,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                 Case "Cereais"
 
                     If dgv_Acessos_Agricola.RowCount <= 0 Then
+                        Call Loading_Fim(False)
                         Exit Sub
                     End If
                     For ilinha = 0 To dgv_Acessos_Agricola.RowCount - 1
