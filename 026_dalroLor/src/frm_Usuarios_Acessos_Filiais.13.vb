@@ -44,7 +44,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                 Case "Ajuda"
 
                     ' An empty grid leaves before any command is built or sent.
-                    If dgv_Acessos_Ajuda.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Ajuda.RowCount <= 0 Then Call Loading_Fim(False) : Exit Sub
 
                     For i = 0 To dgv_Acessos_Ajuda.RowCount - 1
 
@@ -75,7 +75,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                 ' Same steps as the Ajuda case, run against the Faturamento grid.
                 Case "Faturamento"
 
-                    If dgv_Acessos_Faturamento.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Faturamento.RowCount <= 0 Then Call Loading_Fim(False) : Exit Sub
 
                     For i = 0 To dgv_Acessos_Faturamento.RowCount - 1
 
@@ -96,7 +96,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                 Case "Financeiro"
 
-                    If dgv_Acessos_Financeiro.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Financeiro.RowCount <= 0 Then Call Loading_Fim(False) : Exit Sub
 
                     For i = 0 To dgv_Acessos_Financeiro.RowCount - 1
 
@@ -115,7 +115,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                 Case "Estoque"
 
-                    If dgv_Acessos_Estoque.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Estoque.RowCount <= 0 Then Call Loading_Fim(False) : Exit Sub
 
                     For i = 0 To dgv_Acessos_Estoque.RowCount - 1
 
@@ -134,7 +134,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                 Case "Compras"
 
-                    If dgv_Acessos_Compras.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Compras.RowCount <= 0 Then Call Loading_Fim(False) : Exit Sub
 
                     For i = 0 To dgv_Acessos_Compras.RowCount - 1
 
@@ -152,7 +152,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                 Case "Gerenciador Empresa"
 
-                    If dgv_Acessos_Gerenciador.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Gerenciador.RowCount <= 0 Then Call Loading_Fim(False) : Exit Sub
 
                     For i = 0 To dgv_Acessos_Gerenciador.RowCount - 1
 
@@ -170,7 +170,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                 Case "Contabilidade"
 
-                    If dgv_Acessos_Contabilidade.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Contabilidade.RowCount <= 0 Then Call Loading_Fim(False) : Exit Sub
 
                     For i = 0 To dgv_Acessos_Contabilidade.RowCount - 1
 
@@ -188,7 +188,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                 Case "NF-e"
 
-                    If dgv_Acessos_NFE.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_NFE.RowCount <= 0 Then Call Loading_Fim(False) : Exit Sub
 
                     For i = 0 To dgv_Acessos_NFE.RowCount - 1
                         sCmd = sCmd &
@@ -205,7 +205,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                 Case "Administração"
 
-                    If dgv_Acessos_Administracao.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Administracao.RowCount <= 0 Then Call Loading_Fim(False) : Exit Sub
 
                     For i = 0 To dgv_Acessos_Administracao.RowCount - 1
                         sCmd = sCmd &
@@ -222,7 +222,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                 ' The "Arquivos" caption is served by the Exportacao grid.
                 Case "Arquivos"
 
-                    If dgv_Acessos_Exportacao.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Exportacao.RowCount <= 0 Then Call Loading_Fim(False) : Exit Sub
 
                     For i = 0 To dgv_Acessos_Exportacao.RowCount - 1
                         sCmd = sCmd &
@@ -238,7 +238,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                 Case "CT-e"
 
-                    If dgv_Acessos_CTE.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_CTE.RowCount <= 0 Then Call Loading_Fim(False) : Exit Sub
 
                     For i = 0 To dgv_Acessos_CTE.RowCount - 1
                         sCmd = sCmd &
@@ -255,7 +255,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                 ' The "Cereais" caption is served by the Agricola grid.
                 Case "Cereais"
 
-                    If dgv_Acessos_Agricola.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Agricola.RowCount <= 0 Then Call Loading_Fim(False) : Exit Sub
 
                     For i = 0 To dgv_Acessos_Agricola.RowCount - 1
                         sCmd = sCmd &
