@@ -30,10 +30,10 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                 Case "Ajuda"
                     ' An empty grid leaves the handler here, with no database call, no message and
                     ' no refresh.
-                    If dgv_Acessos_Ajuda.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Ajuda.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
 
                     For i = 0 To dgv_Acessos_Ajuda.RowCount - 1
-                        If dgv_Acessos_Ajuda.RowCount <= 0 Then Exit Sub
+                        If dgv_Acessos_Ajuda.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
                         ' Each grid row adds one UPDATE, ended by a newline, so all rows go to the
                         ' server in one batch. For example, three rows give three statements. The
                         ' form code comes from the first cell, Cells(0), of each row. Being an
@@ -52,10 +52,10 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                     CnBanco.Execute(str)
 
                 Case "Faturamento"
-                    If dgv_Acessos_Faturamento.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Faturamento.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
 
                     For i = 0 To dgv_Acessos_Faturamento.RowCount - 1
-                        If dgv_Acessos_Faturamento.RowCount <= 0 Then Exit Sub
+                        If dgv_Acessos_Faturamento.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
                         str = str & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS " &
                                             "SET X_HABILITA_CAMPOS = 1 " &
                                             "WHERE CD_FORMULARIO = " & Valor_Sql(dgv_Acessos_Faturamento.Rows(i).Cells(0).Value) &
@@ -66,7 +66,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                     CnBanco.Execute(str)
 
                 Case "Financeiro"
-                    If dgv_Acessos_Financeiro.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Financeiro.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
 
                     For i = 0 To dgv_Acessos_Financeiro.RowCount - 1
                         str = str & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS " &
@@ -79,7 +79,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                     CnBanco.Execute(str)
 
                 Case "Estoque"
-                    If dgv_Acessos_Estoque.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Estoque.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
 
                     For i = 0 To dgv_Acessos_Estoque.RowCount - 1
                         str = str & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS " &
@@ -92,7 +92,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                     CnBanco.Execute(str)
 
                 Case "Compras"
-                    If dgv_Acessos_Compras.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Compras.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
 
                     For i = 0 To dgv_Acessos_Compras.RowCount - 1
                         str = str & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS " &
@@ -105,7 +105,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                     CnBanco.Execute(str)
 
                 Case "Gerenciador Empresa"
-                    If dgv_Acessos_Gerenciador.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Gerenciador.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
 
                     For i = 0 To dgv_Acessos_Gerenciador.RowCount - 1
                         str = str & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS " &
@@ -118,7 +118,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                     CnBanco.Execute(str)
 
                 Case "Contabilidade"
-                    If dgv_Acessos_Contabilidade.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Contabilidade.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
 
                     For i = 0 To dgv_Acessos_Contabilidade.RowCount - 1
                         str = str & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS " &
@@ -131,7 +131,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                     CnBanco.Execute(str)
 
                 Case "NF-e"
-                    If dgv_Acessos_NFE.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_NFE.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
 
                     For i = 0 To dgv_Acessos_NFE.RowCount - 1
                         str = str & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS " &
@@ -144,7 +144,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                     CnBanco.Execute(str)
 
                 Case "Administração"
-                    If dgv_Acessos_Administracao.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Administracao.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
 
                     For i = 0 To dgv_Acessos_Administracao.RowCount - 1
                         str = str & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS " &
@@ -157,7 +157,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                     CnBanco.Execute(str)
 
                 Case "Arquivos"
-                    If dgv_Acessos_Exportacao.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Exportacao.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
 
                     For i = 0 To dgv_Acessos_Exportacao.RowCount - 1
                         str = str & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS " &
@@ -170,7 +170,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                     CnBanco.Execute(str)
 
                 Case "CT-e"
-                    If dgv_Acessos_CTE.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_CTE.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
 
                     For i = 0 To dgv_Acessos_CTE.RowCount - 1
                         str = str & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS " &
@@ -183,7 +183,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                     CnBanco.Execute(str)
 
                 Case "Cereais"
-                    If dgv_Acessos_Agricola.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Agricola.RowCount <= 0 Then Loading_Fim(False) : Exit Sub
 
                     For i = 0 To dgv_Acessos_Agricola.RowCount - 1
                         str = str & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS " &
