@@ -29,6 +29,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                     ' With an empty grid, the method ends here with no SQL, no success message and
                     ' no reload.
                     If Not dgv_Acessos_Ajuda.RowCount > 0 Then
+                        Call Loading_Fim(False)
                         Exit Sub
                     End If
 
@@ -51,6 +52,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                     ' FATURAMENTO
                 Case "Faturamento"
                     If Not dgv_Acessos_Faturamento.RowCount > 0 Then
+                        Call Loading_Fim(False)
                         Exit Sub
                     End If
 
@@ -69,6 +71,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                     ' Financeiro
                 Case "Financeiro"
                     If Not dgv_Acessos_Financeiro.RowCount > 0 Then
+                        Call Loading_Fim(False)
                         Exit Sub
                     End If
 
@@ -88,6 +91,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                 Case "Estoque"
 
                     If Not dgv_Acessos_Estoque.RowCount > 0 Then
+                        Call Loading_Fim(False)
                         Exit Sub
                     End If
 
@@ -104,6 +108,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                 Case "Compras"
 
                     If Not dgv_Acessos_Compras.RowCount > 0 Then
+                        Call Loading_Fim(False)
                         Exit Sub
                     End If
 
@@ -121,6 +126,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                     ' The caption here is "Gerenciador Empresa", not just "Gerenciador".
                     If Not dgv_Acessos_Gerenciador.RowCount > 0 Then
+                        Call Loading_Fim(False)
                         Exit Sub
                     End If
 
@@ -137,6 +143,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                 Case "Contabilidade"
 
                     If Not dgv_Acessos_Contabilidade.RowCount > 0 Then
+                        Call Loading_Fim(False)
                         Exit Sub
                     End If
 
@@ -153,6 +160,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                 Case "NF-e"
 
                     If Not dgv_Acessos_NFE.RowCount > 0 Then
+                        Call Loading_Fim(False)
                         Exit Sub
                     End If
 
@@ -169,6 +177,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                 Case "Administração"
 
                     If Not dgv_Acessos_Administracao.RowCount > 0 Then
+                        Call Loading_Fim(False)
                         Exit Sub
                     End If
 
@@ -187,6 +196,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                     ' The "Arquivos" tab is backed by the Exportacao grid, not a grid named after
                     ' the caption.
                     If Not dgv_Acessos_Exportacao.RowCount > 0 Then
+                        Call Loading_Fim(False)
                         Exit Sub
                     End If
 
@@ -203,6 +213,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                 Case "CT-e"
 
                     If Not dgv_Acessos_CTE.RowCount > 0 Then
+                        Call Loading_Fim(False)
                         Exit Sub
                     End If
 
@@ -220,6 +231,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                     ' The "Cereais" tab is backed by the Agricola grid.
                     If Not dgv_Acessos_Agricola.RowCount > 0 Then
+                        Call Loading_Fim(False)
                         Exit Sub
                     End If
 
