@@ -25,7 +25,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                 '--AJUDA
                 Case "Ajuda"
-                    If dgv_Acessos_Ajuda.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Ajuda.RowCount <= 0 Then Call Procedures.Loading_Fim(False) : Exit Sub
                     ' The loop bounds include both ends, so 3 rows give indexes 0 to 2 and produce
                     ' three UPDATE statements.
                     vQtdeReg = dgv_Acessos_Ajuda.RowCount - 1
@@ -45,7 +45,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                 '--FATURAMENTO
                 Case "Faturamento"
-                    If dgv_Acessos_Faturamento.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Faturamento.RowCount <= 0 Then Call Procedures.Loading_Fim(False) : Exit Sub
                     vQtdeReg = dgv_Acessos_Faturamento.RowCount - 1
                     For vCont = 0 To vQtdeReg
                         If dgv_Acessos_Faturamento.RowCount <= 0 Then Exit Sub
@@ -56,7 +56,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                 '--FINANCEIRO
                 Case "Financeiro"
-                    If dgv_Acessos_Financeiro.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Financeiro.RowCount <= 0 Then Call Procedures.Loading_Fim(False) : Exit Sub
                     vQtdeReg = dgv_Acessos_Financeiro.RowCount - 1
                     For vCont = 0 To vQtdeReg
                         vSql = vSql & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS SET X_METODO = 1 WHERE CD_FORMULARIO = " & SqlNumero(dgv_Acessos_Financeiro.Rows(vCont).Cells.Item(0).Value) & " AND CD_CODUSUARIO = " & SqlNumero(frm_Usuarios.lbl_Cod.Text) & " AND (CD_EMPRESA = " & SqlNumero(txt_Empresa_Permissao.Text) & ") AND (CD_FILIAL = " & SqlNumero(txt_Filial_Permissao.Text) & ")" & ControlChars.NewLine
@@ -65,7 +65,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                 '--Estoque
                 Case "Estoque"
-                    If dgv_Acessos_Estoque.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Estoque.RowCount <= 0 Then Call Procedures.Loading_Fim(False) : Exit Sub
                     vQtdeReg = dgv_Acessos_Estoque.RowCount - 1
                     For vCont = 0 To vQtdeReg
                         vSql = vSql & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS SET X_METODO = 1 WHERE CD_FORMULARIO = " & SqlNumero(dgv_Acessos_Estoque.Rows(vCont).Cells.Item(0).Value) & " AND CD_CODUSUARIO = " & SqlNumero(frm_Usuarios.lbl_Cod.Text) & " AND (CD_EMPRESA = " & SqlNumero(txt_Empresa_Permissao.Text) & ") AND (CD_FILIAL = " & SqlNumero(txt_Filial_Permissao.Text) & ")" & ControlChars.NewLine
@@ -74,7 +74,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                 '--COMPRAS
                 Case "Compras"
-                    If dgv_Acessos_Compras.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Compras.RowCount <= 0 Then Call Procedures.Loading_Fim(False) : Exit Sub
                     vQtdeReg = dgv_Acessos_Compras.RowCount - 1
                     For vCont = 0 To vQtdeReg
                         vSql = vSql & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS SET X_METODO = 1 WHERE CD_FORMULARIO = " & SqlNumero(dgv_Acessos_Compras.Rows(vCont).Cells.Item(0).Value) & " AND CD_CODUSUARIO = " & SqlNumero(frm_Usuarios.lbl_Cod.Text) & " AND (CD_EMPRESA = " & SqlNumero(txt_Empresa_Permissao.Text) & ") AND (CD_FILIAL = " & SqlNumero(txt_Filial_Permissao.Text) & ")" & ControlChars.NewLine
@@ -83,7 +83,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                 '--GERENCIADOR
                 Case "Gerenciador Empresa"
-                    If dgv_Acessos_Gerenciador.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Gerenciador.RowCount <= 0 Then Call Procedures.Loading_Fim(False) : Exit Sub
                     vQtdeReg = dgv_Acessos_Gerenciador.RowCount - 1
                     For vCont = 0 To vQtdeReg
                         vSql = vSql & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS SET X_METODO = 1 WHERE CD_FORMULARIO = " & SqlNumero(dgv_Acessos_Gerenciador.Rows(vCont).Cells.Item(0).Value) & " AND CD_CODUSUARIO = " & SqlNumero(frm_Usuarios.lbl_Cod.Text) & " AND (CD_EMPRESA = " & SqlNumero(txt_Empresa_Permissao.Text) & ") AND (CD_FILIAL = " & SqlNumero(txt_Filial_Permissao.Text) & ")" & ControlChars.NewLine
@@ -92,7 +92,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                 '--CONTABILIDADE
                 Case "Contabilidade"
-                    If dgv_Acessos_Contabilidade.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Contabilidade.RowCount <= 0 Then Call Procedures.Loading_Fim(False) : Exit Sub
                     vQtdeReg = dgv_Acessos_Contabilidade.RowCount - 1
                     For vCont = 0 To vQtdeReg
                         vSql = vSql & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS SET X_METODO = 1 WHERE CD_FORMULARIO = " & SqlNumero(dgv_Acessos_Contabilidade.Rows(vCont).Cells.Item(0).Value) & " AND CD_CODUSUARIO = " & SqlNumero(frm_Usuarios.lbl_Cod.Text) & " AND (CD_EMPRESA = " & SqlNumero(txt_Empresa_Permissao.Text) & ") AND (CD_FILIAL = " & SqlNumero(txt_Filial_Permissao.Text) & ")" & ControlChars.NewLine
@@ -101,7 +101,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                 '--NFE
                 Case "NF-e"
-                    If dgv_Acessos_NFE.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_NFE.RowCount <= 0 Then Call Procedures.Loading_Fim(False) : Exit Sub
                     vQtdeReg = dgv_Acessos_NFE.RowCount - 1
                     For vCont = 0 To vQtdeReg
                         vSql = vSql & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS SET X_METODO = 1 WHERE CD_FORMULARIO = " & SqlNumero(dgv_Acessos_NFE.Rows(vCont).Cells.Item(0).Value) & " AND CD_CODUSUARIO = " & SqlNumero(frm_Usuarios.lbl_Cod.Text) & " AND (CD_EMPRESA = " & SqlNumero(txt_Empresa_Permissao.Text) & ") AND (CD_FILIAL = " & SqlNumero(txt_Filial_Permissao.Text) & ")" & ControlChars.NewLine
@@ -110,7 +110,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                 '--ADM
                 Case "Administração"
-                    If dgv_Acessos_Administracao.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Administracao.RowCount <= 0 Then Call Procedures.Loading_Fim(False) : Exit Sub
                     vQtdeReg = dgv_Acessos_Administracao.RowCount - 1
                     For vCont = 0 To vQtdeReg
                         vSql = vSql & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS SET X_METODO = 1 WHERE CD_FORMULARIO = " & SqlNumero(dgv_Acessos_Administracao.Rows(vCont).Cells.Item(0).Value) & " AND CD_CODUSUARIO = " & SqlNumero(frm_Usuarios.lbl_Cod.Text) & " AND (CD_EMPRESA = " & SqlNumero(txt_Empresa_Permissao.Text) & ") AND (CD_FILIAL = " & SqlNumero(txt_Filial_Permissao.Text) & ")" & ControlChars.NewLine
@@ -119,7 +119,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                 '--ARQUIVOS
                 Case "Arquivos"
-                    If dgv_Acessos_Exportacao.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Exportacao.RowCount <= 0 Then Call Procedures.Loading_Fim(False) : Exit Sub
                     vQtdeReg = dgv_Acessos_Exportacao.RowCount - 1
                     For vCont = 0 To vQtdeReg
                         vSql = vSql & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS SET X_METODO = 1 WHERE CD_FORMULARIO = " & SqlNumero(dgv_Acessos_Exportacao.Rows(vCont).Cells.Item(0).Value) & " AND CD_CODUSUARIO = " & SqlNumero(frm_Usuarios.lbl_Cod.Text) & " AND (CD_EMPRESA = " & SqlNumero(txt_Empresa_Permissao.Text) & ") AND (CD_FILIAL = " & SqlNumero(txt_Filial_Permissao.Text) & ")" & ControlChars.NewLine
@@ -128,7 +128,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                 '--CT-E
                 Case "CT-e"
-                    If dgv_Acessos_CTE.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_CTE.RowCount <= 0 Then Call Procedures.Loading_Fim(False) : Exit Sub
                     vQtdeReg = dgv_Acessos_CTE.RowCount - 1
                     For vCont = 0 To vQtdeReg
                         vSql = vSql & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS SET X_METODO = 1 WHERE CD_FORMULARIO = " & SqlNumero(dgv_Acessos_CTE.Rows(vCont).Cells.Item(0).Value) & " AND CD_CODUSUARIO = " & SqlNumero(frm_Usuarios.lbl_Cod.Text) & " AND (CD_EMPRESA = " & SqlNumero(txt_Empresa_Permissao.Text) & ") AND (CD_FILIAL = " & SqlNumero(txt_Filial_Permissao.Text) & ")" & ControlChars.NewLine
@@ -137,7 +137,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                 '--CEREAIS
                 Case "Cereais"
-                    If dgv_Acessos_Agricola.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Agricola.RowCount <= 0 Then Call Procedures.Loading_Fim(False) : Exit Sub
                     vQtdeReg = dgv_Acessos_Agricola.RowCount - 1
                     For vCont = 0 To vQtdeReg
                         vSql = vSql & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS SET X_METODO = 1 WHERE CD_FORMULARIO = " & SqlNumero(dgv_Acessos_Agricola.Rows(vCont).Cells.Item(0).Value) & " AND CD_CODUSUARIO = " & SqlNumero(frm_Usuarios.lbl_Cod.Text) & " AND (CD_EMPRESA = " & SqlNumero(txt_Empresa_Permissao.Text) & ") AND (CD_FILIAL = " & SqlNumero(txt_Filial_Permissao.Text) & ")" & ControlChars.NewLine
