@@ -446,7 +446,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
     End Sub
 
     Private Sub txt_Localizar_Texto_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Localizar_Texto.KeyPress
-        Call Localizar_Grid()
+        Me.BeginInvoke(New MethodInvoker(AddressOf Localizar_Grid))
     End Sub
 #End Region
 
