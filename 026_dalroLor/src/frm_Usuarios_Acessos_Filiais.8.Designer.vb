@@ -53,7 +53,7 @@ Partial Class frm_Usuarios_Acessos_Filiais
 	Friend WithEvents Column17 As DataGridViewCheckBoxColumn
 	Friend WithEvents Column18 As DataGridViewCheckBoxColumn
 	Friend WithEvents Column19 As DataGridViewTextBoxColumn
-	Friend WithEvents X_HABILITA_CAMPOS_NFE As DataGridViewTextBoxColumn
+	Friend WithEvents X_HABILITA_CAMPOS_NFE As DataGridViewCheckBoxColumn
 	Friend WithEvents NR_DIAS_ALTERAR_DADOS_NFE As DataGridViewTextBoxColumn
 	Friend WithEvents DS_CAMPO_ORDENAR_NFE As DataGridViewTextBoxColumn
 	Friend WithEvents DataGridViewTextBoxColumn13 As DataGridViewTextBoxColumn
