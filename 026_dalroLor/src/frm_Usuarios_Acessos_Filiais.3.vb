@@ -260,10 +260,13 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                     dgv_Empresas.DataSource = Bs_Empresas
                     If dgv_Empresas.RowCount = 0 Then
                         ' When the user has no rows, one row is copied from every company in
-                        ' TBL_EMPRESAS. The procedure then calls itself to rebind the grid, so the
-                        ' branch-permission prompt can appear a second time.
-                        CnBanco.Execute("INSERT INTO TBL_USUARIOS_ACESSOS_EMPRESAS (CD_EMPRESA, DS_EMPRESA, CD_USUARIO) SELECT CD_EMPRESA, DS_EMPRESA, " & frm_Usuarios.lbl_Cod.Text & " FROM DBO.TBL_EMPRESAS")
-                        Call Pesquisar()
+                        ' TBL_EMPRESAS. When rows were inserted, the procedure then calls itself to
+                        ' rebind the grid, so the branch-permission prompt can appear a second time.
+                        Dim Inseridos_Empresas As Object = Nothing
+                        CnBanco.Execute("INSERT INTO TBL_USUARIOS_ACESSOS_EMPRESAS (CD_EMPRESA, DS_EMPRESA, CD_USUARIO) SELECT CD_EMPRESA, DS_EMPRESA, " & frm_Usuarios.lbl_Cod.Text & " FROM DBO.TBL_EMPRESAS", Inseridos_Empresas)
+                        If CInt(Inseridos_Empresas) > 0 Then
+                            Call Pesquisar()
+                        End If
                     Else
                         dgv_Empresas.Focus()
                     End If
@@ -279,8 +282,11 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                     If dgv_Filial.RowCount = 0 Then
                         ' The seed copies every branch in TBL_EMPRESAS_FILIAIS for the user, with
                         ' no filter on company.
-                        CnBanco.Execute("INSERT INTO DBO.TBL_USUARIOS_ACESSOS_FILIAIS (CD_FILIAL, DS_FILIAL, CD_USUARIO) SELECT CD_FILIAL, DS_FILIAL, " & frm_Usuarios.lbl_Cod.Text & " FROM DBO.TBL_EMPRESAS_FILIAIS")
-                        Call Pesquisar()
+                        Dim Inseridos_Filiais As Object = Nothing
+                        CnBanco.Execute("INSERT INTO DBO.TBL_USUARIOS_ACESSOS_FILIAIS (CD_FILIAL, DS_FILIAL, CD_USUARIO) SELECT CD_FILIAL, DS_FILIAL, " & frm_Usuarios.lbl_Cod.Text & " FROM DBO.TBL_EMPRESAS_FILIAIS", Inseridos_Filiais)
+                        If CInt(Inseridos_Filiais) > 0 Then
+                            Call Pesquisar()
+                        End If
                     Else
                         dgv_Filial.Focus()
                     End If
