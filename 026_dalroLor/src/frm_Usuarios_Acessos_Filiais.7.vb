@@ -28,7 +28,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                 Case "Ajuda" 'Ajuda
                     ' An empty grid leaves the method at once, with no success message and no
                     ' reload.
-                    If dgv_Acessos_Ajuda.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Ajuda.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
                     For iCont = 0 To dgv_Acessos_Ajuda.RowCount - 1
                         If dgv_Acessos_Ajuda.RowCount <= 0 Then Exit Sub
                         ' Each grid row adds one UPDATE, and the statements are joined by line
@@ -45,7 +45,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                     ConexaoBd.CnBanco.Execute(sSql)
 
                 Case "Faturamento" 'Vendas
-                    If dgv_Acessos_Faturamento.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Faturamento.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
                     For iCont = 0 To dgv_Acessos_Faturamento.RowCount - 1
                         If dgv_Acessos_Faturamento.RowCount <= 0 Then Exit Sub
                         sSql = sSql & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS SET X_ACESSO = 1, X_VISUALIZAR = 1, X_INCLUIR = 1, X_ALTERAR = 1, " &
@@ -54,7 +54,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                     Next
                     ConexaoBd.CnBanco.Execute(sSql)
                 Case "Financeiro"
-                    If dgv_Acessos_Financeiro.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Financeiro.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
                     For iCont = 0 To dgv_Acessos_Financeiro.RowCount - 1
                         sSql = sSql & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS SET X_ACESSO = 1, X_VISUALIZAR = 1, X_INCLUIR = 1, X_ALTERAR = 1, " &
                       "X_EXCLUIR = 1, X_OCULTA_PESQUISA = 1, X_METODO = 1, X_HABILITA_CAMPOS = 1 " &
@@ -62,7 +62,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                     Next
                     ConexaoBd.CnBanco.Execute(sSql)
                 Case "Estoque"
-                    If dgv_Acessos_Estoque.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Estoque.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
                     For iCont = 0 To dgv_Acessos_Estoque.RowCount - 1
                         sSql = sSql & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS SET X_ACESSO = 1, X_VISUALIZAR = 1, X_INCLUIR = 1, X_ALTERAR = 1, " &
                       "X_EXCLUIR = 1, X_OCULTA_PESQUISA = 1, X_METODO = 1, X_HABILITA_CAMPOS = 1 " &
@@ -70,7 +70,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                     Next
                     ConexaoBd.CnBanco.Execute(sSql)
                 Case "Compras"
-                    If dgv_Acessos_Compras.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Compras.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
                     For iCont = 0 To dgv_Acessos_Compras.RowCount - 1
                         sSql = sSql & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS SET X_ACESSO = 1, X_VISUALIZAR = 1, X_INCLUIR = 1, X_ALTERAR = 1, " &
                       "X_EXCLUIR = 1, X_OCULTA_PESQUISA = 1, X_METODO = 1, X_HABILITA_CAMPOS = 1 " &
@@ -80,7 +80,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                 Case "Gerenciador Empresa" 'Gerenciador Empresa
                     ' The "Gerenciador Empresa" caption is served by the dgv_Acessos_Gerenciador
                     ' grid.
-                    If dgv_Acessos_Gerenciador.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Gerenciador.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
                     For iCont = 0 To dgv_Acessos_Gerenciador.RowCount - 1
                         sSql = sSql & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS SET X_ACESSO = 1, X_VISUALIZAR = 1, X_INCLUIR = 1, X_ALTERAR = 1, " &
                       "X_EXCLUIR = 1, X_OCULTA_PESQUISA = 1, X_METODO = 1, X_HABILITA_CAMPOS = 1 " &
@@ -89,7 +89,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                     ConexaoBd.CnBanco.Execute(sSql)
 
                 Case "Contabilidade"
-                    If dgv_Acessos_Contabilidade.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Contabilidade.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
                     For iCont = 0 To dgv_Acessos_Contabilidade.RowCount - 1
                         sSql = sSql & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS SET X_ACESSO = 1, X_VISUALIZAR = 1, X_INCLUIR = 1, X_ALTERAR = 1, " &
                       "X_EXCLUIR = 1, X_OCULTA_PESQUISA = 1, X_METODO = 1, X_HABILITA_CAMPOS = 1 " &
@@ -97,7 +97,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                     Next
                     ConexaoBd.CnBanco.Execute(sSql)
                 Case "NF-e" 'Notas Fiscais
-                    If dgv_Acessos_NFE.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_NFE.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
                     For iCont = 0 To dgv_Acessos_NFE.RowCount - 1
                         sSql = sSql & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS SET X_ACESSO = 1, X_VISUALIZAR = 1, X_INCLUIR = 1, X_ALTERAR = 1, " &
                       "X_EXCLUIR = 1, X_OCULTA_PESQUISA = 1, X_METODO = 1, X_HABILITA_CAMPOS = 1 " &
@@ -105,7 +105,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                     Next
                     ConexaoBd.CnBanco.Execute(sSql)
                 Case "Administração" 'Administração
-                    If dgv_Acessos_Administracao.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Administracao.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
                     For iCont = 0 To dgv_Acessos_Administracao.RowCount - 1
                         sSql = sSql & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS SET X_ACESSO = 1, X_VISUALIZAR = 1, X_INCLUIR = 1, X_ALTERAR = 1, " &
                         "X_EXCLUIR = 1, X_OCULTA_PESQUISA = 1, X_METODO = 1, X_HABILITA_CAMPOS = 1 " &
@@ -115,7 +115,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                 Case "Arquivos" 'Arquivos
                     ' The "Arquivos" caption is served by the dgv_Acessos_Exportacao grid. Keep
                     ' this pairing if either name changes.
-                    If dgv_Acessos_Exportacao.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Exportacao.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
                     For iCont = 0 To dgv_Acessos_Exportacao.RowCount - 1
                         sSql = sSql & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS SET X_ACESSO = 1, X_VISUALIZAR = 1, X_INCLUIR = 1, X_ALTERAR = 1, " &
                       "X_EXCLUIR = 1, X_OCULTA_PESQUISA = 1, X_METODO = 1, X_HABILITA_CAMPOS = 1 " &
@@ -123,7 +123,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                     Next
                     ConexaoBd.CnBanco.Execute(sSql)
                 Case "CT-e" 'CT-e
-                    If dgv_Acessos_CTE.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_CTE.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
                     For iCont = 0 To dgv_Acessos_CTE.RowCount - 1
                         sSql = sSql & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS SET X_ACESSO = 1, X_VISUALIZAR = 1, X_INCLUIR = 1, X_ALTERAR = 1, " &
                       "X_EXCLUIR = 1, X_OCULTA_PESQUISA = 1, X_METODO = 1, X_HABILITA_CAMPOS = 1 " &
@@ -133,7 +133,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                 Case "Cereais"
                     ' The "Cereais" caption is served by the dgv_Acessos_Agricola grid.
-                    If dgv_Acessos_Agricola.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Agricola.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
                     For iCont = 0 To dgv_Acessos_Agricola.RowCount - 1
                         sSql = sSql & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS SET X_ACESSO = 1, X_VISUALIZAR = 1, X_INCLUIR = 1, X_ALTERAR = 1, " &
                       "X_EXCLUIR = 1, X_OCULTA_PESQUISA = 1, X_METODO = 1, X_HABILITA_CAMPOS = 1 " &
