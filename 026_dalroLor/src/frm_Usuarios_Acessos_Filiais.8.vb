@@ -49,6 +49,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                     ' is shown.
                     If dgv_Acessos_Ajuda.RowCount <= 0 Then
 
+                        Loading_Fim(False)
                         Exit Sub
 
                     End If
@@ -77,6 +78,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                     If dgv_Acessos_Faturamento.RowCount <= 0 Then
 
+                        Loading_Fim(False)
                         Exit Sub
 
                     End If
@@ -100,6 +102,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                     If dgv_Acessos_Financeiro.RowCount <= 0 Then
 
+                        Loading_Fim(False)
                         Exit Sub
 
                     End If
@@ -119,6 +122,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                     If dgv_Acessos_Estoque.RowCount <= 0 Then
 
+                        Loading_Fim(False)
                         Exit Sub
 
                     End If
@@ -136,6 +140,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                     If dgv_Acessos_Compras.RowCount <= 0 Then
 
+                        Loading_Fim(False)
                         Exit Sub
 
                     End If
@@ -153,6 +158,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                     If dgv_Acessos_Gerenciador.RowCount <= 0 Then
 
+                        Loading_Fim(False)
                         Exit Sub
 
                     End If
@@ -170,6 +176,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                     If dgv_Acessos_Contabilidade.RowCount <= 0 Then
 
+                        Loading_Fim(False)
                         Exit Sub
 
                     End If
@@ -187,6 +194,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                     If dgv_Acessos_NFE.RowCount <= 0 Then
 
+                        Loading_Fim(False)
                         Exit Sub
 
                     End If
@@ -204,6 +212,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                     If dgv_Acessos_Administracao.RowCount <= 0 Then
 
+                        Loading_Fim(False)
                         Exit Sub
 
                     End If
@@ -221,6 +230,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                     If dgv_Acessos_Exportacao.RowCount <= 0 Then
 
+                        Loading_Fim(False)
                         Exit Sub
 
                     End If
@@ -239,6 +249,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                     If dgv_Acessos_CTE.RowCount <= 0 Then
 
+                        Loading_Fim(False)
                         Exit Sub
 
                     End If
@@ -256,6 +267,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                     If dgv_Acessos_Agricola.RowCount <= 0 Then
 
+                        Loading_Fim(False)
                         Exit Sub
 
                     End If
