@@ -26,7 +26,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
             Select Case tab_Acessos.SelectedTab.Text
                 Case "Ajuda"
                     ' An empty grid leaves here with no message and no refresh.
-                    If dgv_Acessos_Ajuda.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Ajuda.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
 
                     For vCount = 0 To dgv_Acessos_Ajuda.RowCount - 1
 
@@ -44,7 +44,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                     ' of three forms sends three UPDATE lines in a single batch.
                     cnBanco.Execute(vSql)
                 Case "Faturamento"
-                    If dgv_Acessos_Faturamento.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Faturamento.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
 
                     For vCount = 0 To dgv_Acessos_Faturamento.RowCount - 1
 
@@ -55,7 +55,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                     cnBanco.Execute(vSql)
                 Case "Financeiro"
-                    If dgv_Acessos_Financeiro.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Financeiro.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
 
                     For vCount = 0 To dgv_Acessos_Financeiro.RowCount - 1
                         ' Same pattern as the other tabs: one UPDATE per listed form, separated by
@@ -65,7 +65,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                     cnBanco.Execute(vSql)
                 Case "Estoque"
-                    If dgv_Acessos_Estoque.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Estoque.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
 
                     For vCount = 0 To dgv_Acessos_Estoque.RowCount - 1
                         vSql = vSql & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS SET X_ACESSO = 1 WHERE CD_FORMULARIO = " & CLng(dgv_Acessos_Estoque.Rows(vCount).Cells(0).Value) & " AND CD_CODUSUARIO = " & CLng(My.Forms.frm_Usuarios.lbl_Cod.Text) & " AND (CD_EMPRESA = " & CLng(txt_Empresa_Permissao.Text) & ") AND (CD_FILIAL = " & CLng(txt_Filial_Permissao.Text) & ")" & vbNewLine
@@ -73,7 +73,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                     cnBanco.Execute(vSql)
                 Case "Compras"
-                    If dgv_Acessos_Compras.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Compras.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
 
                     For vCount = 0 To dgv_Acessos_Compras.RowCount - 1
                         vSql = vSql & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS SET X_ACESSO = 1 WHERE CD_FORMULARIO = " & CLng(dgv_Acessos_Compras.Rows(vCount).Cells(0).Value) & " AND CD_CODUSUARIO = " & CLng(My.Forms.frm_Usuarios.lbl_Cod.Text) & " AND (CD_EMPRESA = " & CLng(txt_Empresa_Permissao.Text) & ") AND (CD_FILIAL = " & CLng(txt_Filial_Permissao.Text) & ")" & vbNewLine
@@ -82,7 +82,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                     cnBanco.Execute(vSql)
                 ' The caption "Gerenciador Empresa" maps to dgv_Acessos_Gerenciador.
                 Case "Gerenciador Empresa"
-                    If dgv_Acessos_Gerenciador.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Gerenciador.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
 
                     For vCount = 0 To dgv_Acessos_Gerenciador.RowCount - 1
                         vSql = vSql & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS SET X_ACESSO = 1 WHERE CD_FORMULARIO = " & CLng(dgv_Acessos_Gerenciador.Rows(vCount).Cells(0).Value) & " AND CD_CODUSUARIO = " & CLng(My.Forms.frm_Usuarios.lbl_Cod.Text) & " AND (CD_EMPRESA = " & CLng(txt_Empresa_Permissao.Text) & ") AND (CD_FILIAL = " & CLng(txt_Filial_Permissao.Text) & ")" & vbNewLine
@@ -90,7 +90,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                     cnBanco.Execute(vSql)
                 Case "Contabilidade"
-                    If dgv_Acessos_Contabilidade.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Contabilidade.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
 
                     For vCount = 0 To dgv_Acessos_Contabilidade.RowCount - 1
                         vSql = vSql & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS SET X_ACESSO = 1 WHERE CD_FORMULARIO = " & CLng(dgv_Acessos_Contabilidade.Rows(vCount).Cells(0).Value) & " AND CD_CODUSUARIO = " & CLng(My.Forms.frm_Usuarios.lbl_Cod.Text) & " AND (CD_EMPRESA = " & CLng(txt_Empresa_Permissao.Text) & ") AND (CD_FILIAL = " & CLng(txt_Filial_Permissao.Text) & ")" & vbNewLine
@@ -98,7 +98,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                     cnBanco.Execute(vSql)
                 Case "NF-e"
-                    If dgv_Acessos_NFE.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_NFE.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
 
                     For vCount = 0 To dgv_Acessos_NFE.RowCount - 1
                         vSql = vSql & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS SET X_ACESSO = 1 WHERE CD_FORMULARIO = " & CLng(dgv_Acessos_NFE.Rows(vCount).Cells(0).Value) & " AND CD_CODUSUARIO = " & CLng(My.Forms.frm_Usuarios.lbl_Cod.Text) & " AND (CD_EMPRESA = " & CLng(txt_Empresa_Permissao.Text) & ") AND (CD_FILIAL = " & CLng(txt_Filial_Permissao.Text) & ")" & vbNewLine
@@ -106,7 +106,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                     cnBanco.Execute(vSql)
                 Case "Administração"
-                    If dgv_Acessos_Administracao.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Administracao.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
 
                     For vCount = 0 To dgv_Acessos_Administracao.RowCount - 1
                         vSql = vSql & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS SET X_ACESSO = 1 WHERE CD_FORMULARIO = " & CLng(dgv_Acessos_Administracao.Rows(vCount).Cells(0).Value) & " AND CD_CODUSUARIO = " & CLng(My.Forms.frm_Usuarios.lbl_Cod.Text) & " AND (CD_EMPRESA = " & CLng(txt_Empresa_Permissao.Text) & ") AND (CD_FILIAL = " & CLng(txt_Filial_Permissao.Text) & ")" & vbNewLine
@@ -116,7 +116,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                 ' The caption "Arquivos" maps to dgv_Acessos_Exportacao, so renaming either one
                 ' breaks the link.
                 Case "Arquivos"
-                    If dgv_Acessos_Exportacao.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Exportacao.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
 
                     For vCount = 0 To dgv_Acessos_Exportacao.RowCount - 1
                         vSql = vSql & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS SET X_ACESSO = 1 WHERE CD_FORMULARIO = " & CLng(dgv_Acessos_Exportacao.Rows(vCount).Cells(0).Value) & " AND CD_CODUSUARIO = " & CLng(My.Forms.frm_Usuarios.lbl_Cod.Text) & " AND (CD_EMPRESA = " & CLng(txt_Empresa_Permissao.Text) & ") AND (CD_FILIAL = " & CLng(txt_Filial_Permissao.Text) & ")" & vbNewLine
@@ -124,7 +124,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                     cnBanco.Execute(vSql)
                 Case "CT-e"
-                    If dgv_Acessos_CTE.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_CTE.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
 
                     For vCount = 0 To dgv_Acessos_CTE.RowCount - 1
                         vSql = vSql & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS SET X_ACESSO = 1 WHERE CD_FORMULARIO = " & CLng(dgv_Acessos_CTE.Rows(vCount).Cells(0).Value) & " AND CD_CODUSUARIO = " & CLng(My.Forms.frm_Usuarios.lbl_Cod.Text) & " AND (CD_EMPRESA = " & CLng(txt_Empresa_Permissao.Text) & ") AND (CD_FILIAL = " & CLng(txt_Filial_Permissao.Text) & ")" & vbNewLine
@@ -133,7 +133,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
                     cnBanco.Execute(vSql)
                 ' The caption "Cereais" maps to dgv_Acessos_Agricola.
                 Case "Cereais"
-                    If dgv_Acessos_Agricola.RowCount <= 0 Then Exit Sub
+                    If dgv_Acessos_Agricola.RowCount <= 0 Then Procedures.Loading_Fim(False) : Exit Sub
 
                     For vCount = 0 To dgv_Acessos_Agricola.RowCount - 1
                         vSql = vSql & "UPDATE DBO.TBL_USUARIOS_PERMISSOES_FILIAIS SET X_ACESSO = 1 WHERE CD_FORMULARIO = " & CLng(dgv_Acessos_Agricola.Rows(vCount).Cells(0).Value) & " AND CD_CODUSUARIO = " & CLng(My.Forms.frm_Usuarios.lbl_Cod.Text) & " AND (CD_EMPRESA = " & CLng(txt_Empresa_Permissao.Text) & ") AND (CD_FILIAL = " & CLng(txt_Filial_Permissao.Text) & ")" & vbNewLine
