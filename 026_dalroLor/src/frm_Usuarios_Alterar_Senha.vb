@@ -65,13 +65,14 @@ Public Class frm_Usuarios_Alterar_Senha
                 Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Reg, sSql)
                 sSql = String.Empty
 
+                Try
                 If .RecordCount > 0 Then
                     ' The stored DS_SENHA is compared with the cipher of the typed current
                     ' password, so this needs Cifra to give the same output for the same input. On
                     ' mismatch Grava stays False, so the dialog stays open.
                     If .Fields("DS_SENHA").Value <> _criptografia.Cifra(txt_Senha_Atual.Text) Then
                         MsgBox("SENHA DO USUÁRIO INVÁLIDA!", vbExclamation + vbOKOnly, My.Application.Info.Title)
-                        txt_Senha.Focus()
+                        txt_Senha_Atual.Focus()
                     Else
                         frm_Principal.st_Status.Text = "Aguarde... Atualizando Senha do Usuário."
                         Application.DoEvents()
@@ -91,7 +92,9 @@ Public Class frm_Usuarios_Alterar_Senha
                     End If
                 End If
 
-                .Close()
+                Finally
+                    Fechar_Recordset(Reg)
+                End Try
             End With
 
             Reg = Nothing
@@ -147,10 +150,6 @@ Public Class frm_Usuarios_Alterar_Senha
     End Sub
 
     Private Sub txt_Senha_Atual_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Senha_Atual.KeyPress
-        ' Commas are blocked only in the current-password field.
-        If e.KeyChar = "," Then
-            e.Handled = True
-        End If
         ' KeyPress runs before the pressed key is applied, so a length over 9 means the field
         ' already holds 10 or more characters. The text is cut to its first 9, and the key, unless
         ' handled, is applied afterwards.
