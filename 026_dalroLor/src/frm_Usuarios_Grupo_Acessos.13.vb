@@ -116,15 +116,18 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
 
                 With AdoRst
 
-                    If .RecordCount = 0 Then
-                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Empresa, "Nenhuma Empresa com este Código.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
-                        e.Cancel = True
-                    Else
-                        lbl_Empresa.Text = .Fields("DS_EMPRESA").Value
-                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Empresa, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
-                    End If
+                    Try
+                        If .RecordCount = 0 Then
+                            Call Provider_Erro(frm_Principal.ErrorProvider, txt_Empresa, "Nenhuma Empresa com este Código.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
+                            e.Cancel = True
+                        Else
+                            lbl_Empresa.Text = .Fields("DS_EMPRESA").Value
+                            Call Provider_Erro(frm_Principal.ErrorProvider, txt_Empresa, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
+                        End If
 
-                    .Close()
+                    Finally
+                        Call Fechar_Recordset(AdoRst)
+                    End Try
                     AdoRst = Nothing
                 End With
             Else
@@ -222,15 +225,18 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
 
                 With AdoRst
 
-                    If .RecordCount = 0 Then
-                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Filial, "Nenhuma Filial com este Código", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
-                        e.Cancel = True
-                    Else
-                        lbl_Filial.Text = .Fields("DS_FILIAL").Value
-                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Filial, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
-                    End If
+                    Try
+                        If .RecordCount = 0 Then
+                            Call Provider_Erro(frm_Principal.ErrorProvider, txt_Filial, "Nenhuma Filial com este Código", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
+                            e.Cancel = True
+                        Else
+                            lbl_Filial.Text = .Fields("DS_FILIAL").Value
+                            Call Provider_Erro(frm_Principal.ErrorProvider, txt_Filial, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
+                        End If
 
-                    .Close()
+                    Finally
+                        Call Fechar_Recordset(AdoRst)
+                    End Try
                     AdoRst = Nothing
                 End With
             Else
