@@ -128,7 +128,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
                     If Trim(txt_Localizar_Texto.Text) <> "" Then
                         ' The text is matched anywhere in the screen name, so "Cli" finds
                         ' "Cadastro de Clientes".
-                        dv.RowFilter = "DS_FORMULARIO LIKE '%" + txt_Localizar_Texto.Text + "%'"
+                        dv.RowFilter = "DS_FORMULARIO LIKE '%" + Escapa_Filtro(txt_Localizar_Texto.Text) + "%'"
                     Else
                         ' With no search text, every row with a non-empty screen name is shown.
                         dv.RowFilter = "DS_FORMULARIO <> ''"
@@ -140,7 +140,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
                     dv = New Data.DataView(Ds_Faturamento.Tables(0))
 
                     If Trim(txt_Localizar_Texto.Text) <> "" Then
-                        dv.RowFilter = "DS_FORMULARIO LIKE '%" + txt_Localizar_Texto.Text + "%'"
+                        dv.RowFilter = "DS_FORMULARIO LIKE '%" + Escapa_Filtro(txt_Localizar_Texto.Text) + "%'"
                     Else
                         dv.RowFilter = "DS_FORMULARIO <> ''"
                     End If
@@ -151,7 +151,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
                     dv = New Data.DataView(Ds_Financeiro.Tables(0))
 
                     If Trim(txt_Localizar_Texto.Text) <> "" Then
-                        dv.RowFilter = "DS_FORMULARIO LIKE '%" + txt_Localizar_Texto.Text + "%'"
+                        dv.RowFilter = "DS_FORMULARIO LIKE '%" + Escapa_Filtro(txt_Localizar_Texto.Text) + "%'"
                     Else
                         dv.RowFilter = "DS_FORMULARIO <> ''"
                     End If
@@ -162,7 +162,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
                     dv = New Data.DataView(Ds_Estoque.Tables(0))
 
                     If Trim(txt_Localizar_Texto.Text) <> "" Then
-                        dv.RowFilter = "DS_FORMULARIO LIKE '%" + txt_Localizar_Texto.Text + "%'"
+                        dv.RowFilter = "DS_FORMULARIO LIKE '%" + Escapa_Filtro(txt_Localizar_Texto.Text) + "%'"
                     Else
                         dv.RowFilter = "DS_FORMULARIO <> ''"
                     End If
@@ -173,7 +173,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
                     dv = New Data.DataView(Ds_Compras.Tables(0))
 
                     If Trim(txt_Localizar_Texto.Text) <> "" Then
-                        dv.RowFilter = "DS_FORMULARIO LIKE '%" + txt_Localizar_Texto.Text + "%'"
+                        dv.RowFilter = "DS_FORMULARIO LIKE '%" + Escapa_Filtro(txt_Localizar_Texto.Text) + "%'"
                     Else
                         dv.RowFilter = "DS_FORMULARIO <> ''"
                     End If
@@ -184,7 +184,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
                     dv = New Data.DataView(Ds_Gerenciador.Tables(0))
 
                     If Trim(txt_Localizar_Texto.Text) <> "" Then
-                        dv.RowFilter = "DS_FORMULARIO LIKE '%" + txt_Localizar_Texto.Text + "%'"
+                        dv.RowFilter = "DS_FORMULARIO LIKE '%" + Escapa_Filtro(txt_Localizar_Texto.Text) + "%'"
                     Else
                         dv.RowFilter = "DS_FORMULARIO <> ''"
                     End If
@@ -195,7 +195,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
                     dv = New Data.DataView(Ds_Contabilidade.Tables(0))
 
                     If Trim(txt_Localizar_Texto.Text) <> "" Then
-                        dv.RowFilter = "DS_FORMULARIO LIKE '%" + txt_Localizar_Texto.Text + "%'"
+                        dv.RowFilter = "DS_FORMULARIO LIKE '%" + Escapa_Filtro(txt_Localizar_Texto.Text) + "%'"
                     Else
                         dv.RowFilter = "DS_FORMULARIO <> ''"
                     End If
@@ -206,7 +206,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
                     dv = New Data.DataView(Ds_NFE.Tables(0))
 
                     If Trim(txt_Localizar_Texto.Text) <> "" Then
-                        dv.RowFilter = "DS_FORMULARIO LIKE '%" + txt_Localizar_Texto.Text + "%'"
+                        dv.RowFilter = "DS_FORMULARIO LIKE '%" + Escapa_Filtro(txt_Localizar_Texto.Text) + "%'"
                     Else
                         dv.RowFilter = "DS_FORMULARIO <> ''"
                     End If
@@ -217,7 +217,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
                     dv = New Data.DataView(Ds_Administracao.Tables(0))
 
                     If Trim(txt_Localizar_Texto.Text) <> "" Then
-                        dv.RowFilter = "DS_FORMULARIO LIKE '%" + txt_Localizar_Texto.Text + "%'"
+                        dv.RowFilter = "DS_FORMULARIO LIKE '%" + Escapa_Filtro(txt_Localizar_Texto.Text) + "%'"
                     Else
                         dv.RowFilter = "DS_FORMULARIO <> ''"
                     End If
@@ -228,7 +228,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
                     dv = New Data.DataView(Ds_CTE.Tables(0))
 
                     If Trim(txt_Localizar_Texto.Text) <> "" Then
-                        dv.RowFilter = "DS_FORMULARIO LIKE '%" + txt_Localizar_Texto.Text + "%'"
+                        dv.RowFilter = "DS_FORMULARIO LIKE '%" + Escapa_Filtro(txt_Localizar_Texto.Text) + "%'"
                     Else
                         dv.RowFilter = "DS_FORMULARIO <> ''"
                     End If
@@ -239,7 +239,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
                     dv = New Data.DataView(Ds_Agricola.Tables(0))
 
                     If Trim(txt_Localizar_Texto.Text) <> "" Then
-                        dv.RowFilter = "DS_FORMULARIO LIKE '%" + txt_Localizar_Texto.Text + "%'"
+                        dv.RowFilter = "DS_FORMULARIO LIKE '%" + Escapa_Filtro(txt_Localizar_Texto.Text) + "%'"
                     Else
                         dv.RowFilter = "DS_FORMULARIO <> ''"
                     End If
@@ -250,7 +250,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
                     dv = New Data.DataView(Ds_Exportacao.Tables(0))
 
                     If Trim(txt_Localizar_Texto.Text) <> "" Then
-                        dv.RowFilter = "DS_FORMULARIO LIKE '%" + txt_Localizar_Texto.Text + "%'"
+                        dv.RowFilter = "DS_FORMULARIO LIKE '%" + Escapa_Filtro(txt_Localizar_Texto.Text) + "%'"
                     Else
                         dv.RowFilter = "DS_FORMULARIO <> ''"
                     End If
@@ -273,6 +273,21 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
         End Try
     End Sub
 
+    Friend Shared Function Escapa_Filtro(ByVal texto As String) As String
+        Dim sb As New System.Text.StringBuilder()
+        For Each c As Char In texto
+            Select Case c
+                Case "*"c, "%"c, "["c, "]"c
+                    sb.Append("[").Append(c).Append("]")
+                Case "'"c
+                    sb.Append("''")
+                Case Else
+                    sb.Append(c)
+            End Select
+        Next
+        Return sb.ToString()
+    End Function
+
     Private Sub btn_Localizar_Texto_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Localizar_Texto.Click
         Call Localizar_Grid()
     End Sub
@@ -287,7 +302,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
     Private Sub txt_Localizar_Texto_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Localizar_Texto.KeyPress
         ' The search runs on every key press as well as on the button, so the grid follows the
         ' typing.
-        Call Localizar_Grid()
+        Me.BeginInvoke(New MethodInvoker(AddressOf Localizar_Grid))
     End Sub
 
 End Class
