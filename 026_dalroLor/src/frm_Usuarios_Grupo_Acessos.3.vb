@@ -38,6 +38,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
                 Dim X_Rst1 As New ADODB.Recordset
                 Dim X_Query As String = ""
 
+                Try
                 With X_Rst_Aux
                     .ActiveConnection = ConexaoBd.CnBanco
                     .CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -89,6 +90,11 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
                     .Close()
                     X_Rst_Aux = Nothing
                 End With
+                Finally
+                    If X_Rst1.State <> ADODB.ObjectStateEnum.adStateClosed AndAlso X_Rst1.EditMode <> ADODB.EditModeEnum.adEditNone Then X_Rst1.CancelUpdate()
+                    Call Fechar_Recordset(X_Rst1)
+                    Call Fechar_Recordset(X_Rst_Aux)
+                End Try
             End If
 
         Catch ex As Exception
@@ -431,12 +437,13 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
                     dgv_Empresas.DataSource = Bs_Empresas
 
                     If dgv_Empresas.RowCount = 0 Then
-                        ' When the group has no company rows, every company is copied to it and
-                        ' the search runs again so the new rows are shown. The repeated call also
-                        ' runs the permission row step again.
+                        ' When the group has no company rows, every company is copied to it and,
+                        ' when any were copied, the search runs again so the new rows are shown.
+                        ' The repeated call also runs the permission row step again.
+                        Dim X_Linhas As Object = Nothing
                         ConexaoBd.CnBanco.Execute("INSERT INTO DBO.TBL_USUARIOS_GRUPO_ACESSOS_EMPRESAS (CD_EMPRESA, DS_EMPRESA, CD_GRUPO)" &
-                                        " SELECT CD_EMPRESA, DS_EMPRESA, " & frm_Usuarios_Grupo.lbl_Cod.Text & " FROM DBO.TBL_EMPRESAS")
-                        Call Pesquisar()
+                                        " SELECT CD_EMPRESA, DS_EMPRESA, " & frm_Usuarios_Grupo.lbl_Cod.Text & " FROM DBO.TBL_EMPRESAS", X_Linhas)
+                        If CInt(X_Linhas) > 0 Then Call Pesquisar()
                     Else
                         dgv_Empresas.Focus()
                     End If
@@ -457,9 +464,10 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
                     If dgv_Filial.RowCount = 0 Then
                         ' This works the same as the companies tab: when there are no branch rows,
                         ' every branch is copied to the group and the search repeats.
+                        Dim X_Linhas As Object = Nothing
                         ConexaoBd.CnBanco.Execute("INSERT INTO DBO.TBL_USUARIOS_GRUPO_ACESSOS_FILIAIS (CD_FILIAL, DS_FILIAL, CD_GRUPO)" &
-                                        " SELECT CD_FILIAL, DS_FILIAL, " & frm_Usuarios_Grupo.lbl_Cod.Text & " FROM DBO.TBL_EMPRESAS_FILIAIS")
-                        Call Pesquisar()
+                                        " SELECT CD_FILIAL, DS_FILIAL, " & frm_Usuarios_Grupo.lbl_Cod.Text & " FROM DBO.TBL_EMPRESAS_FILIAIS", X_Linhas)
+                        If CInt(X_Linhas) > 0 Then Call Pesquisar()
                     Else
                         dgv_Filial.Focus()
                     End If
