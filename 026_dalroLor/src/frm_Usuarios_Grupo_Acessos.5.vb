@@ -10,30 +10,31 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
 
     Private Sub btn_Salvar_Click(sender As Object, e As EventArgs) Handles btn_Salvar.Click
 
+        Dim Transacao_Aberta As Boolean = False
         ' Any exception in any step goes to Trata_Erros, and the confirmation and Close are
-        ' skipped, so the form stays open. Statements that already ran stay in the database. A
-        ' failure in a later module therefore leaves the financial fields and earlier modules
+        ' skipped, so the form stays open. Statements that already ran are rolled back, so a
+        ' failure in a later module leaves neither the financial fields nor earlier modules
         ' saved.
         Try
-            ' The financial limits and search options are saved only while the Financeiro tab is
-            ' showing. From any other tab these fields are not written. The match is on the tab's
-            ' display text, so renaming the tab stops this branch from running.
-            Select Case tab_Acessos.SelectedTab.Text
-                Case "Financeiro"
-                    Formata_Campos()
-                    ' SelectedIndex is stored as it is, so the saved value depends on the order of
-                    ' the combo's items. When nothing is selected, -1 is stored.
-                    Executa_Comando("UPDATE DBO.TBL_USUARIOS_GRUPO SET X_PESQUISA_TITULOS_CP = ? WHERE CD_GRUPO = ?", cmb_Pesquisa_TitulosCP.SelectedIndex, frm_Usuarios_Grupo.lbl_Cod.Text)
-                    Executa_Comando("UPDATE DBO.TBL_USUARIOS_GRUPO SET X_PESQUISA_TITULOS_CR = ? WHERE CD_GRUPO = ?", cmb_Pesquisa_TitulosCR.SelectedIndex, frm_Usuarios_Grupo.lbl_Cod.Text)
-                    ' CDbl follows the current culture and raises on an empty or non-numeric box.
-                    ' That stops the save after the two search options are already written and
-                    ' before any grid is processed.
-                    Executa_Comando("UPDATE DBO.TBL_USUARIOS_GRUPO SET VL_MAXIMO_BAIXA_TITULOS_CP = ? WHERE CD_GRUPO = ?", CDbl(txt_VlMaximo_BaixaCP.Text), frm_Usuarios_Grupo.lbl_Cod.Text)
-                    Executa_Comando("UPDATE DBO.TBL_USUARIOS_GRUPO SET VL_MAXIMO_BAIXA_TITULOS_CR = ? WHERE CD_GRUPO = ?", CDbl(txt_VlMaximo_BaixaCR.Text), frm_Usuarios_Grupo.lbl_Cod.Text)
-                    Executa_Comando("UPDATE DBO.TBL_USUARIOS_GRUPO SET PR_MAXIMO_DESCONTO_FINANCEIRO = ? WHERE CD_GRUPO = ?", CDbl(txt_PrMaximo_Desconto.Text), frm_Usuarios_Grupo.lbl_Cod.Text)
-                    Executa_Comando("UPDATE DBO.TBL_USUARIOS_GRUPO SET VL_MAXIMO_DESCONTO_FINANCEIRO = ? WHERE CD_GRUPO = ?", CDbl(txt_VlMaximo_Desconto.Text), frm_Usuarios_Grupo.lbl_Cod.Text)
+            ConexaoBd.CnBanco.BeginTrans()
+            Transacao_Aberta = True
+            ' The financial limits and search options are saved, whichever tab is showing, once the
+            ' Financeiro tab has loaded them.
+            If Ds_Financeiro.Tables.Count > 0 Then
+                Formata_Campos()
+                ' SelectedIndex is stored as it is, so the saved value depends on the order of
+                ' the combo's items. When nothing is selected, -1 is stored.
+                Executa_Comando("UPDATE DBO.TBL_USUARIOS_GRUPO SET X_PESQUISA_TITULOS_CP = ? WHERE CD_GRUPO = ?", cmb_Pesquisa_TitulosCP.SelectedIndex, frm_Usuarios_Grupo.lbl_Cod.Text)
+                Executa_Comando("UPDATE DBO.TBL_USUARIOS_GRUPO SET X_PESQUISA_TITULOS_CR = ? WHERE CD_GRUPO = ?", cmb_Pesquisa_TitulosCR.SelectedIndex, frm_Usuarios_Grupo.lbl_Cod.Text)
+                ' CDbl follows the current culture and raises on an empty or non-numeric box.
+                ' That stops the save before any grid is processed, and the two search options
+                ' already written are rolled back.
+                Executa_Comando("UPDATE DBO.TBL_USUARIOS_GRUPO SET VL_MAXIMO_BAIXA_TITULOS_CP = ? WHERE CD_GRUPO = ?", CDbl(txt_VlMaximo_BaixaCP.Text), frm_Usuarios_Grupo.lbl_Cod.Text)
+                Executa_Comando("UPDATE DBO.TBL_USUARIOS_GRUPO SET VL_MAXIMO_BAIXA_TITULOS_CR = ? WHERE CD_GRUPO = ?", CDbl(txt_VlMaximo_BaixaCR.Text), frm_Usuarios_Grupo.lbl_Cod.Text)
+                Executa_Comando("UPDATE DBO.TBL_USUARIOS_GRUPO SET PR_MAXIMO_DESCONTO_FINANCEIRO = ? WHERE CD_GRUPO = ?", CDbl(txt_PrMaximo_Desconto.Text), frm_Usuarios_Grupo.lbl_Cod.Text)
+                Executa_Comando("UPDATE DBO.TBL_USUARIOS_GRUPO SET VL_MAXIMO_DESCONTO_FINANCEIRO = ? WHERE CD_GRUPO = ?", CDbl(txt_VlMaximo_Desconto.Text), frm_Usuarios_Grupo.lbl_Cod.Text)
 
-            End Select
+            End If
 
             ' IsCurrentCellDirty catches an edit still open in the cell editor, which HasChanges
             ' does not yet reflect. EndEdit then commits that edit before any value is read. A
@@ -234,10 +235,16 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
                 Next
             End If
 
+            ConexaoBd.CnBanco.CommitTrans()
+            Transacao_Aberta = False
+
             MsgBox("DADOS ATUALIZADOS COM SUCESSO!", MsgBoxStyle.Information, My.Application.Info.Title)
 
             Me.Close()
         Catch ex As Exception
+            If Transacao_Aberta Then
+                ConexaoBd.CnBanco.RollbackTrans()
+            End If
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
 
