@@ -43,6 +43,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
                         ' looks up 12. A value beyond the Long range throws and ends in the Catch.
                         SQL = "SELECT CD_EMPRESA, DS_EMPRESA FROM DBO.TBL_EMPRESAS WHERE CD_EMPRESA = " & CLng(txt_Empresa_Permissao.Text)
                         Call Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rsBanco, SQL)
+                        Try
                         SQL = String.Empty
 
                         If .RecordCount = 0 Then
@@ -58,7 +59,9 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
                             Call Pesquisar(True)
                         End If
 
-                        .Close()
+                        Finally
+                            Call Fechar_Recordset(rsBanco)
+                        End Try
                         rsBanco = Nothing
                     End With
                 Else
