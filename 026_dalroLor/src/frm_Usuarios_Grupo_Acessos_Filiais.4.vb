@@ -12,18 +12,17 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
     Private Sub btn_Salvar_Click(sender As Object, e As EventArgs) Handles btn_Salvar.Click
 
         Try
-            Dim selectedTab = tab_Acessos.SelectedTab.Text
             Dim SQlDataAdapter As OleDbCommandBuilder
-            Select Case selectedTab
-                Case "Financeiro"
-                    Formata_Campos()
-                    ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_USUARIOS_GRUPO SET X_PESQUISA_TITULOS_CP = " & cmb_Pesquisa_TitulosCP.SelectedIndex & " WHERE CD_GRUPO = " & CLng(frm_Usuarios_Grupo.lbl_Cod.Text))
-                    ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_USUARIOS_GRUPO SET X_PESQUISA_TITULOS_CR = " & cmb_Pesquisa_TitulosCR.SelectedIndex & " WHERE CD_GRUPO = " & CLng(frm_Usuarios_Grupo.lbl_Cod.Text))
-                    ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_USUARIOS_GRUPO SET VL_MAXIMO_BAIXA_TITULOS_CP = " & Replace(CStr(CDbl(txt_VlMaximo_BaixaCP.Text)), ",", ".") & " WHERE CD_GRUPO = " & CLng(frm_Usuarios_Grupo.lbl_Cod.Text))
-                    ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_USUARIOS_GRUPO SET VL_MAXIMO_BAIXA_TITULOS_CR = " & Replace(CStr(CDbl(txt_VlMaximo_BaixaCR.Text)), ",", ".") & " WHERE CD_GRUPO = " & CLng(frm_Usuarios_Grupo.lbl_Cod.Text))
-                    ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_USUARIOS_GRUPO SET PR_MAXIMO_DESCONTO_FINANCEIRO = " & Replace(CStr(CDbl(txt_PrMaximo_Desconto.Text)), ",", ".") & " WHERE CD_GRUPO = " & CLng(frm_Usuarios_Grupo.lbl_Cod.Text))
-                    ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_USUARIOS_GRUPO SET VL_MAXIMO_DESCONTO_FINANCEIRO = " & Replace(CStr(CDbl(txt_VlMaximo_Desconto.Text)), ",", ".") & " WHERE CD_GRUPO = " & CLng(frm_Usuarios_Grupo.lbl_Cod.Text))
-            End Select
+            ' The finance fields are saved from any tab once the Financeiro tab has loaded them.
+            If Ds_Financeiro.Tables.Count > 0 Then
+                Formata_Campos()
+                ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_USUARIOS_GRUPO SET X_PESQUISA_TITULOS_CP = " & cmb_Pesquisa_TitulosCP.SelectedIndex & " WHERE CD_GRUPO = " & CLng(frm_Usuarios_Grupo.lbl_Cod.Text))
+                ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_USUARIOS_GRUPO SET X_PESQUISA_TITULOS_CR = " & cmb_Pesquisa_TitulosCR.SelectedIndex & " WHERE CD_GRUPO = " & CLng(frm_Usuarios_Grupo.lbl_Cod.Text))
+                ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_USUARIOS_GRUPO SET VL_MAXIMO_BAIXA_TITULOS_CP = " & Replace(CStr(CDbl(txt_VlMaximo_BaixaCP.Text)), ",", ".") & " WHERE CD_GRUPO = " & CLng(frm_Usuarios_Grupo.lbl_Cod.Text))
+                ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_USUARIOS_GRUPO SET VL_MAXIMO_BAIXA_TITULOS_CR = " & Replace(CStr(CDbl(txt_VlMaximo_BaixaCR.Text)), ",", ".") & " WHERE CD_GRUPO = " & CLng(frm_Usuarios_Grupo.lbl_Cod.Text))
+                ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_USUARIOS_GRUPO SET PR_MAXIMO_DESCONTO_FINANCEIRO = " & Replace(CStr(CDbl(txt_PrMaximo_Desconto.Text)), ",", ".") & " WHERE CD_GRUPO = " & CLng(frm_Usuarios_Grupo.lbl_Cod.Text))
+                ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_USUARIOS_GRUPO SET VL_MAXIMO_DESCONTO_FINANCEIRO = " & Replace(CStr(CDbl(txt_VlMaximo_Desconto.Text)), ",", ".") & " WHERE CD_GRUPO = " & CLng(frm_Usuarios_Grupo.lbl_Cod.Text))
+            End If
 
             If dgv_Acessos_Ajuda.IsCurrentCellDirty Or Ds_Ajuda.HasChanges = True Then
                 dgv_Acessos_Ajuda.EndEdit()
