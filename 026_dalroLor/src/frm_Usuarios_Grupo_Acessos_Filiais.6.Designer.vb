@@ -876,6 +876,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
         'Column20
         '
         Me.Column20.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.None
+        Me.Column20.DataPropertyName = "X_METODO"
         Me.Column20.HeaderText = "Método"
         Me.Column20.Name = "Column20"
         Me.Column20.Resizable = System.Windows.Forms.DataGridViewTriState.[True]
@@ -885,6 +886,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
         'Column21
         '
         Me.Column21.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.None
+        Me.Column21.DataPropertyName = "X_OCULTA_PESQUISA"
         Me.Column21.HeaderText = "Oculta Pesq."
         Me.Column21.Name = "Column21"
         Me.Column21.Resizable = System.Windows.Forms.DataGridViewTriState.[True]
@@ -893,6 +895,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
         'Column22
         '
         Me.Column22.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.None
+        Me.Column22.DataPropertyName = "CD_CAMPO"
         DataGridViewCellStyle13.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter
         Me.Column22.DefaultCellStyle = DataGridViewCellStyle13
         Me.Column22.HeaderText = "Pesq."
