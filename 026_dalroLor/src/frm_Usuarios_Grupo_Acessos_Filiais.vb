@@ -98,7 +98,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
                 dgv_Natureza_Estoque.Rows(0).Selected = False
             End If
 
-            ' Loading_Fim runs only on success. An exception goes straight to the Catch.
+            ' Loading_Fim runs here on success. On an exception Trata_Erros ends the loading.
             Call Loading_Fim(False)
 
             Dim _Cod_Grupo As String = String.Empty
@@ -326,21 +326,21 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
                 _TBL_EMPRESAS_FILIAIS.CursorLocation = CursorLocationEnum.adUseClient
 
                 Dim _SQL As String = ""
+                Try
                 ' Only branches with a code above zero are considered.
                 _SQL = "SELECT CD_FILIAL, CD_EMPRESA FROM DBO.TBL_EMPRESAS_FILIAIS WHERE CD_FILIAL > 0"
                 Call Abrir_RecordSet(Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, _TBL_EMPRESAS_FILIAIS, _SQL)
 
                 _SQL = String.Empty
-                ' With no branches there is no pair to compare against, so nothing is generated.
+                ' With no branches, nothing is generated.
                 If _TBL_EMPRESAS_FILIAIS.RecordCount > 0 Then
                     If _TBL_FORMULARIOS.State = ObjectStateEnum.adStateOpen Then _TBL_FORMULARIOS.Close()
-                    ' Only the current record of _TBL_EMPRESAS_FILIAIS, the first one returned,
-                    ' feeds this subquery. The recordset is never advanced, so the check covers
-                    ' that one company and branch pair.
+                    ' The company and branch pair in this subquery comes from the permission
+                    ' text boxes, the same pair written by the inserts below.
                     _SQL = "SELECT CD_FORMULARIO FROM DBO.TBL_FORMULARIOS WHERE CD_MODULO = " & _Modulo_NP _
                         & " AND CD_FORMULARIO NOT IN(SELECT CD_FORMULARIO FROM DBO.TBL_USUARIOS_GRUPO_PERMISSOES_FILIAIS" _
                         & " WHERE CD_GRUPO = " & Val(frm_Usuarios_Grupo.lbl_Cod.Text) _
-                        & " AND (CD_EMPRESA = " & _TBL_EMPRESAS_FILIAIS.Fields.Item("CD_EMPRESA").Value & ") AND (CD_FILIAL = " & _TBL_EMPRESAS_FILIAIS.Fields.Item("CD_FILIAL").Value & "))"
+                        & " AND (CD_EMPRESA = " & Val(txt_Empresa_Permissao.Text) & ") AND (CD_FILIAL = " & Val(txt_Filial_Permissao.Text) & "))"
                     Call Abrir_RecordSet(Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, _TBL_FORMULARIOS, _SQL)
 
                     _SQL = String.Empty
@@ -369,8 +369,8 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
                                 _TBL_USUARIOS_GRUPO_PERMISSOES_FILIAIS.Fields("CD_EMPRESA").Value = txt_Empresa_Permissao.Text
                                 _TBL_USUARIOS_GRUPO_PERMISSOES_FILIAIS.Fields("CD_FILIAL").Value = txt_Filial_Permissao.Text
                                 ' Update runs once per row, so a failure partway keeps the rows
-                                ' already written. The Catch then runs and the Close calls below
-                                ' are skipped.
+                                ' already written. The Close calls below still run before the
+                                ' Catch.
                                 _TBL_USUARIOS_GRUPO_PERMISSOES_FILIAIS.Update()
                                 _TBL_FORMULARIOS.MoveNext()
                             Loop
@@ -379,14 +379,17 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
                     End If
                 End If
 
+                Finally
                 If _TBL_FORMULARIOS.State = ObjectStateEnum.adStateOpen Then _TBL_FORMULARIOS.Close()
                 _TBL_FORMULARIOS = Nothing
 
+                If _TBL_USUARIOS_GRUPO_PERMISSOES_FILIAIS.State = ObjectStateEnum.adStateOpen AndAlso _TBL_USUARIOS_GRUPO_PERMISSOES_FILIAIS.EditMode <> EditModeEnum.adEditNone Then _TBL_USUARIOS_GRUPO_PERMISSOES_FILIAIS.CancelUpdate()
                 If _TBL_USUARIOS_GRUPO_PERMISSOES_FILIAIS.State = ObjectStateEnum.adStateOpen Then _TBL_USUARIOS_GRUPO_PERMISSOES_FILIAIS.Close()
                 _TBL_FORMULARIOS = Nothing
 
                 If _TBL_EMPRESAS_FILIAIS.State = ObjectStateEnum.adStateOpen Then _TBL_EMPRESAS_FILIAIS.Close()
                 _TBL_EMPRESAS_FILIAIS = Nothing
+                End Try
             End If
         Catch ex As Exception
             Call Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " + Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
