@@ -156,10 +156,10 @@ Public Class frm_Usuarios_Sincronizar_LANTENO
     End Sub
 
     Private Sub btn_IntegrarComLANTENO_Click(sender As Object, e As EventArgs) Handles btn_IntegrarComLANTENO.Click
+        Dim Rs_PesquisaEmpresa As New ADODB.Recordset
         Try
 
             Loading_Inicia(False)
-            Dim Rs_PesquisaEmpresa As New ADODB.Recordset
             Dim Ds_PesquisaEmpresa As String = String.Empty
             Dim Ds_Licenca As String = String.Empty
 
@@ -247,6 +247,8 @@ Public Class frm_Usuarios_Sincronizar_LANTENO
             ' Closes the hourglass on any failure, so the screen is not left blocked.
             Loading_Fim(False)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+        Finally
+            Fechar_Recordset(Rs_PesquisaEmpresa)
         End Try
     End Sub
 
