@@ -152,7 +152,12 @@ Public Class frm_Usuarios_Visualiza_Permissoes
             frm_Principal.st_Status.Text = "Aguarde... Buscando Conta Contábil a Vista."
             ' Lets the status text repaint before the blocking lookup runs.
             Application.DoEvents()
-            xPermissao = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "X_PERMITE_EDITAR_PERMISSOES_JANELAS", "TBL_USUARIOS", "CD_CODUSUARIO = " & Codigo_Usuario, "", "")
+            Try
+                xPermissao = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "X_PERMITE_EDITAR_PERMISSOES_JANELAS", "TBL_USUARIOS", "CD_CODUSUARIO = " & Codigo_Usuario, "", "")
+            Catch exPermissao As Exception
+                xPermissao = False
+                Call Trata_Erros(exPermissao.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            End Try
             If xPermissao = True Then
                 dgv_Acessos_Usuarios.EditMode = DataGridViewEditMode.EditOnKeystrokeOrF2
             Else
@@ -236,10 +241,12 @@ Public Class frm_Usuarios_Visualiza_Permissoes
         Dim xUpdates As OleDbCommandBuilder
         Try
             ' IsCurrentCellDirty is checked before EndEdit because EndEdit clears it. That is the
-            ' only way an edit still in progress is detected here.
-            If dgv_Acessos_Usuarios.IsCurrentCellDirty = True Or Ds_Permissoes_Usuarios.HasChanges Then
+            ' way a cell edit still in progress is detected here; a row still in edit is detected
+            ' through its DataRowView.
+            If dgv_Acessos_Usuarios.IsCurrentCellDirty = True Or Ds_Permissoes_Usuarios.HasChanges Or (TypeOf Bs_Permissoes_Usuarios.Current Is DataRowView AndAlso DirectCast(Bs_Permissoes_Usuarios.Current, DataRowView).IsEdit) Then
                 ' Commits the cell being edited so the loop reads its new value.
                 dgv_Acessos_Usuarios.EndEdit()
+                Bs_Permissoes_Usuarios.EndEdit()
                 xUpdates = New OleDbCommandBuilder(Dt_Adapter_Permissoes_Usuarios)
                 Ds_Permissoes_Usuarios.Tables(0).GetChanges()
                 Indice = 0
