@@ -196,8 +196,11 @@ Public Class frm_Validacao_Estoque
     ''' </summary>
     Private Sub Get_Estoque_Total()
         Try ' Carrega Filiais.
-            ' Without branch rows the totals query is skipped.
-            If dgv_Estoque.RowCount <= 0 Then Exit Sub
+            ' Without branch rows the totals query is skipped and the totals grid is cleared.
+            If dgv_Estoque.RowCount <= 0 Then
+                dgv_Estoque_Totais.DataSource = Nothing
+                Exit Sub
+            End If
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Vendas do Material."
             Application.DoEvents()
 
