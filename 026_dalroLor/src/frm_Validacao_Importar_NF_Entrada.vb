@@ -164,9 +164,10 @@ Public Class frm_Validacao_Importar_NF_Entrada
             BsPesquisa.DataSource = Ds_Estoque_Filiais
             BsPesquisa.DataMember = Ds_Estoque_Filiais.Tables(0).TableName
 
-            ' Codes of zero or less leave the filter empty, showing the whole order. Otherwise the
-            ' code matches CD_MATERIAL as a number or CD_IDENTIFICACAO as text.
-            If CDbl(codigoMaterial) > 0 Then
+            ' Non-numeric codes and codes of zero or less leave the filter empty, showing the whole
+            ' order. Otherwise the code matches CD_MATERIAL as a number or CD_IDENTIFICACAO as text.
+            Dim valorCodigo As Double
+            If Double.TryParse(codigoMaterial, valorCodigo) AndAlso valorCodigo > 0 Then
                 BsPesquisa.Filter = String.Format("CD_MATERIAL = {0} or CD_IDENTIFICACAO = '{1}'", codigoMaterial, codigoMaterial)
             End If
 
