@@ -148,11 +148,12 @@ Partial Public Class frm_Vendedor
             If Me.ValidarCamposBuscaCep Then
                 Dim cidade As String = Mid(lbl_Cidade.Text, lbl_Cidade.Text.IndexOf("/") + 2, lbl_Cidade.Text.Length)
                 Dim siglaUF As String = Mid(lbl_Cidade.Text, 1, lbl_Cidade.Text.IndexOf("/"))
-                Dim buscarCep As New frmBuscarCep(cidade, siglaUF, txt_Endereco.Text) With {
+                Using buscarCep As New frmBuscarCep(cidade, siglaUF, txt_Endereco.Text) With {
                     .FormOrigem = Me
                 }
-                ' Shown modally. FormOrigem gives the dialog a reference back to this form.
-                buscarCep.ShowDialog()
+                    ' Shown modally. FormOrigem gives the dialog a reference back to this form.
+                    buscarCep.ShowDialog()
+                End Using
             End If
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name(), Me.Name, Nothing)
