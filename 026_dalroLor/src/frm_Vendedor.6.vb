@@ -87,7 +87,7 @@ Partial Public Class frm_Vendedor
                     If Not IsDBNull(.Fields("DS_FILIAIS_ACESSO").Value) Then txt_Filiais_Acesso.Text = .Fields("DS_FILIAIS_ACESSO").Value
                     If Not IsDBNull(.Fields("DS_OBS").Value) Then txt_OBS.Text = .Fields("DS_OBS").Value
                     If Not IsDBNull(.Fields("CD_ALMOXARIFADO").Value) Then txt_Almoxarifado.Text = .Fields("CD_ALMOXARIFADO").Value
-                    If Not IsDBNull(.Fields("CD_ALMOXARIFADO").Value) Then lbl_Almoxarifado.Text = .Fields("DS_ALMOXARIFADO").Value
+                    If Not IsDBNull(.Fields("DS_ALMOXARIFADO").Value) Then lbl_Almoxarifado.Text = .Fields("DS_ALMOXARIFADO").Value
                     If Not IsDBNull(.Fields("CD_OPERADORA").Value) Then txt_Operadora_Celular.Text = .Fields("CD_OPERADORA").Value
                     If Not IsDBNull(.Fields("DS_FILIAL_ENTIDADE").Value) Then txt_Filiais.Text = .Fields("DS_FILIAL_ENTIDADE").Value
                     ' The stored value is used directly as the list position. A null value makes
@@ -113,6 +113,7 @@ Partial Public Class frm_Vendedor
                     ' With no match, the buttons get the same state as on a hit, and the form
                     ' keeps what it showed before.
                     Call Controla_Botoes(4)
+                    frm_Principal.st_Status.Text = "Pronto."
                     Exit Sub
                 End If
             End With
