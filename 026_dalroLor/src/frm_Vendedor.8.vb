@@ -445,6 +445,7 @@ Partial Public Class frm_Vendedor
                 ' the shared cleanup below.
                 Rst_Local.Close()
                 Rst_Local = Nothing
+                frm_Principal.st_Status.Text = "Pronto."
                 Exit Sub
             End If
             Rst_Local.Close()
