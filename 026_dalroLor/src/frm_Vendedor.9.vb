@@ -341,15 +341,14 @@ Partial Public Class frm_Vendedor
                     Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Telefone, "Nr. de Telefone Informado é Inválido.", ErrorIconAlignment.MiddleLeft)
                     e.Cancel = True
                 ElseIf Len(txt_Telefone.Text) = 8 Then
-                    ' Eight digits split 4+4, e.g. "12345678" becomes "1234-5678". Lengths 9, 10
-                    ' and over 11 match no branch: they stay without a dash and the error icon is
-                    ' left as it was.
+                    ' Eight digits split 4+4, e.g. "12345678" becomes "1234-5678". Longer values
+                    ' go to the branch below.
                     txt_Telefone.Text = Mid(txt_Telefone.Text, 1, 4) & "-" & Mid(txt_Telefone.Text, 5, 8)
                     Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Telefone, "", ErrorIconAlignment.MiddleLeft)
-                ElseIf Len(txt_Telefone.Text) = 11 Then
-                    ' Eleven digits split 4+7, e.g. "12345678901" becomes "1234-5678901", because
-                    ' Mid takes whatever is left after position 5.
-                    txt_Telefone.Text = Mid(txt_Telefone.Text, 1, 4) & "-" & Mid(txt_Telefone.Text, 5, 11)
+                Else
+                    ' Nine or more digits split after four, e.g. "12345678901" becomes
+                    ' "1234-5678901", because Mid takes whatever is left after position 5.
+                    txt_Telefone.Text = Mid(txt_Telefone.Text, 1, 4) & "-" & Mid(txt_Telefone.Text, 5)
                     Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Telefone, "", ErrorIconAlignment.MiddleLeft)
                 End If
 
@@ -385,9 +384,9 @@ Partial Public Class frm_Vendedor
                     If Len(txt_Celular.Text) = 9 Then
                         txt_Celular.Text = Mid(txt_Celular.Text, 1, 5) & "-" & Mid(txt_Celular.Text, 6, 8)
                     Else
-                        ' Mid from position 5 takes at most 8 characters, so "1234567890" becomes
-                        ' "1234-567890", and digits past the twelfth are dropped.
-                        txt_Celular.Text = Mid(txt_Celular.Text, 1, 4) & "-" & Mid(txt_Celular.Text, 5, 8)
+                        ' Mid from position 5 takes the rest of the text, so "1234567890" becomes
+                        ' "1234-567890".
+                        txt_Celular.Text = Mid(txt_Celular.Text, 1, 4) & "-" & Mid(txt_Celular.Text, 5)
                     End If
                     Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Celular, "", ErrorIconAlignment.MiddleLeft)
                 End If
@@ -418,8 +417,8 @@ Partial Public Class frm_Vendedor
                     e.Cancel = True
                 Else
                     ' This uses the same 4-digit split as the mobile number, so "12345678" becomes
-                    ' "1234-5678" and anything past twelve digits is cut off.
-                    txt_Fax.Text = Mid(txt_Fax.Text, 1, 4) & "-" & Mid(txt_Fax.Text, 5, 8)
+                    ' "1234-5678" and the rest of the text follows the dash.
+                    txt_Fax.Text = Mid(txt_Fax.Text, 1, 4) & "-" & Mid(txt_Fax.Text, 5)
                     Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Fax, "", ErrorIconAlignment.MiddleLeft)
                 End If
 
