@@ -282,6 +282,7 @@ Public Class frm_Vincular_Tabela_Contabil_Natureza_Estoque
 
             ' If the save fails, the edited list stays in the grid so the user can retry.
             If Not IsSucessoRespostaServico(respostaServico, _mapeamentoCampos, True) Then
+                Atualizar_Menu_Status("Pronto.")
                 Exit Sub
             End If
 
