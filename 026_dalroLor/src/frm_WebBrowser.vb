@@ -1,7 +1,9 @@
 Imports ADODB
+Imports System.Text.RegularExpressions
 
 Public Class frm_WebBrowser
     Dim TbPermissoes As New Recordset
+    Dim Clipboard_Digitado As Boolean = False
 
 #Region " Carrega Botões da Forma e Atualiza Barra Buttons "
     ''' <summary>
@@ -127,6 +129,8 @@ Public Class frm_WebBrowser
             ' With no caller recorded, the current form name is used. Only the federal police data
             ' form loads a page; any other caller leaves the browser blank.
             If frm_Chamou = "" Then frm_Chamou = frm_Nome
+            ' A kept instance is shown again for the next lookup, which types the clipboard anew.
+            Clipboard_Digitado = False
             Select Case frm_Chamou
                 Case "frm_Entidades_Dados_Adicionais_Policia_Federal"
                     navegador.Navigate("http://siproquim.dpf.gov.br/smp/clf/EstadoHabilitacaoEmpresa.do")
@@ -141,13 +145,16 @@ Public Class frm_WebBrowser
 
     Private Sub navegador_DocumentCompleted(sender As Object, e As System.Windows.Forms.WebBrowserDocumentCompletedEventArgs) Handles navegador.DocumentCompleted
         Try
-            ' Whatever text is on the clipboard is typed as keystrokes into the focused page
-            ' element each time a document finishes loading. SendKeys reads + ^ % ~ { } ( ) as
-            ' special keys.
-            SendKeys.Send(Clipboard.GetText)
             ' Keys pressed inside the page go to the HTML document, not the form's KeyDown. Each
             ' load brings a new body, so the Escape handler is attached again after every load.
             AddHandler navegador.Document.Body.KeyDown, New HtmlElementEventHandler(AddressOf navegador_KeyDown)
+            ' Whatever text is on the clipboard is typed as keystrokes into the focused page
+            ' element once, when the first document finishes loading. SendKeys reads + ^ % ~ { } ( ) [ ]
+            ' as special keys, so they are wrapped in braces to be typed as literal text.
+            If Not Clipboard_Digitado Then
+                Clipboard_Digitado = True
+                SendKeys.Send(Regex.Replace(Clipboard.GetText, "[+^%~(){}\[\]]", "{$0}"))
+            End If
         Catch ex As System.Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " &
                      System.Reflection.MethodBase.GetCurrentMethod.Name(),
