@@ -60,7 +60,7 @@ Partial Public Module Funcoes
                 If .RecordCount > 0 Then
                     Dim Al_Percentual As String = ""
 
-                    Al_Percentual = .Fields("AL_ICMS_DENTRO_UF").Value
+                    Al_Percentual = Convert.ToString(.Fields("AL_ICMS_DENTRO_UF").Value)
 
                     ' A product with neither a grade nor a subgroup grade has no tax rules, so
                     ' nothing further is queried.
@@ -82,6 +82,7 @@ Partial Public Module Funcoes
                     Rs_Grade_Tributaria_Entidade = Nothing
                     Return Ds_Grade_Tributaria
                 End If
+                .Close()
             End With
             If Not IsNumeric(Cd_Grade_Tributaria_Entidade) Then Return Ds_Grade_Tributaria
 
@@ -103,7 +104,7 @@ Partial Public Module Funcoes
                     Dim Nr_IE_ST As String = ""
                     Dim Al_Percentual_Entidade As String = ""
 
-                    If .Fields("NR_IE").Value = "ISENTO" Then
+                    If Convert.ToString(.Fields("NR_IE").Value) = "ISENTO" Then
                     End If
 
                     Al_Percentual_Entidade = .Fields("AL_ICMS_DENTRO").Value
