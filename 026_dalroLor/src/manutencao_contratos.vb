@@ -228,10 +228,10 @@ Public Class Manutencao_Contratos
             ' report -1.
             lo_Recordset.CursorLocation = CursorLocationEnum.adUseClient
 
-            ' Without a filter the query has no restriction, and the first row of the whole table
-            ' is loaded whatever ids were passed.
+            ' Without a filter the query is restricted only by the contract and id that were
+            ' passed.
             If String.IsNullOrEmpty(Filtro) Then
-                ls_sql = "SELECT * FROM TMP_CONTRATOS_GESTAO_MANUTENCAO "
+                ls_sql = "SELECT * FROM TMP_CONTRATOS_GESTAO_MANUTENCAO WHERE (CD_CONTRATO > 0) AND (CD_CONTRATO = " & CLng(Cd_Contrato) & ") AND (CD_ID = " & CLng(Cd_Id) & ")"
             Else
                 ' Filtro must begin with a WHERE clause because the contract and id conditions are
                 ' appended with AND. Non-numeric Cd_Contrato or Cd_Id makes CLng throw, which ends
@@ -276,7 +276,7 @@ Public Class Manutencao_Contratos
             Return Nothing
         Finally
             ls_sql = String.Empty
-            lo_Recordset.Close()
+            Fechar_Recordset(lo_Recordset)
 
             lo_Recordset = Nothing
         End Try
@@ -331,7 +331,7 @@ Public Class Manutencao_Contratos
                 ' The old and new values go in as quoted text without the separator swap, so they
                 ' keep the culture format. The login text has single quotes doubled to stay inside
                 ' the SQL literal.
-                ConexaoBd.CnBanco_Log.Execute("INSERT INTO DBO.TBL_LOG (CD_USUARIO, CD_CHAVE_TABELA, CD_FORMULARIO, DS_FORMULARIO, DS_NOMEFORM, DS_DATABASE_LOG, DT_LOG, DS_CAMPO, DS_DADOS_ATUAIS, DS_DADOS_ANTERIORES, DS_TABELA, DS_LOGIN)" & "VALUES (" & Cd_Usuario & ", " & Cd_Id_Servico_Fixo & ", " & Cod_Formulario & ", 'frm_Contratos_Gestao_Valores_Fixos', 'frm_Contratos_Gestao_Valores_Fixos', '" & ConexaoBd.CnBanco_Log.DefaultDatabase & "', GETDATE(), 'VL_VALOR', '" & Vl_Servico & "', '" & Vl_Servico_Atualizado & "', 'TBL_CONTRATOS_GESTAO_VALORES_FIXOS', '" & Replace(frm_Principal.st_Usuario.Text, "'", "''") & "')")
+                ConexaoBd.CnBanco_Log.Execute("INSERT INTO DBO.TBL_LOG (CD_USUARIO, CD_CHAVE_TABELA, CD_FORMULARIO, DS_FORMULARIO, DS_NOMEFORM, DS_DATABASE_LOG, DT_LOG, DS_CAMPO, DS_DADOS_ATUAIS, DS_DADOS_ANTERIORES, DS_TABELA, DS_LOGIN)" & "VALUES (" & Cd_Usuario & ", " & Cd_Id_Servico_Fixo & ", " & Cod_Formulario & ", 'frm_Contratos_Gestao_Valores_Fixos', 'frm_Contratos_Gestao_Valores_Fixos', '" & ConexaoBd.CnBanco_Log.DefaultDatabase & "', GETDATE(), 'VL_VALOR', '" & Vl_Servico_Atualizado & "', '" & Vl_Servico & "', 'TBL_CONTRATOS_GESTAO_VALORES_FIXOS', '" & Replace(frm_Principal.st_Usuario.Text, "'", "''") & "')")
             End If
 
             ' The update, the log and the history are separate statements with no transaction. If
@@ -350,7 +350,7 @@ Public Class Manutencao_Contratos
 
             Cod_Formulario = obterFormulario("frm_Contratos_Gestao_Valores_Variaveis")
             If Cd_Usuario <> 0 Then
-                ConexaoBd.CnBanco_Log.Execute("INSERT INTO DBO.TBL_LOG ( CD_USUARIO, CD_CHAVE_TABELA, CD_FORMULARIO, DS_FORMULARIO, DS_NOMEFORM, DS_DATABASE_LOG, DT_LOG, DS_CAMPO, DS_DADOS_ATUAIS, DS_DADOS_ANTERIORES, DS_TABELA, DS_LOGIN)" & "VALUES (" & Cd_Usuario & ", " & Cd_Id_Servico_Fixo & ", " & Cod_Formulario & ", 'frm_Contratos_Gestao_Valores_Variaveis', 'frm_Contratos_Gestao_Valores_Variaveis', '" & ConexaoBd.CnBanco_Log.DefaultDatabase & "', GETDATE(), 'VL_VALOR', '" & Vl_Servico & "', '" & Vl_Servico_Atualizado & "', 'TBL_CONTRATOS_GESTAO_VALORES_VARIAVEIS', '" & Replace(frm_Principal.st_Usuario.Text, "'", "''") & "')")
+                ConexaoBd.CnBanco_Log.Execute("INSERT INTO DBO.TBL_LOG ( CD_USUARIO, CD_CHAVE_TABELA, CD_FORMULARIO, DS_FORMULARIO, DS_NOMEFORM, DS_DATABASE_LOG, DT_LOG, DS_CAMPO, DS_DADOS_ATUAIS, DS_DADOS_ANTERIORES, DS_TABELA, DS_LOGIN)" & "VALUES (" & Cd_Usuario & ", " & Cd_Id_Servico_Fixo & ", " & Cod_Formulario & ", 'frm_Contratos_Gestao_Valores_Variaveis', 'frm_Contratos_Gestao_Valores_Variaveis', '" & ConexaoBd.CnBanco_Log.DefaultDatabase & "', GETDATE(), 'VL_VALOR', '" & Vl_Servico_Atualizado & "', '" & Vl_Servico & "', 'TBL_CONTRATOS_GESTAO_VALORES_VARIAVEIS', '" & Replace(frm_Principal.st_Usuario.Text, "'", "''") & "')")
             End If
 
             ConexaoBd.CnBanco.Execute("INSERT INTO dbo.TBL_CONTRATOS_HISTORICO_VALORES ( CD_CONTRATO,CD_SERVICO,DS_ORIGEM_MUDANCA,CD_USUARIOAT,VL_ANTERIOR,VL_NOVO) VALUES (" & Cd_Contrato & ", " & Cd_Servico & ", 'VARIAVEL', " & Cd_Usuario & ", " & Replace(Vl_Servico, ",", ".") & ", " & Replace(Vl_Servico_Atualizado, ",", ".") & ")")
