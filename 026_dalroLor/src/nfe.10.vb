@@ -105,11 +105,11 @@ Partial Public Class nfe
                                                            "")
                             ' The same format string must be used in both calls so the checked
                             ' path and the opened path stay identical.
-                            If File.Exists(String.Format("{0} \NFe\Eventos\{1}\Assinados\ {2}-evento.xml",
+                            If File.Exists(String.Format("{0}\NFe\Eventos\{1}\Assinados\{2}-evento.xml",
                                                          My.Application.Info.DirectoryPath.ToString,
                                                          Tp_Pessoa,
                                                          Nr_ChaveNFE)) Then
-                                Process.Start(String.Format("{0} \NFe\Eventos\{1}\Assinados\ {2}-evento.xml",
+                                Process.Start(String.Format("{0}\NFe\Eventos\{1}\Assinados\{2}-evento.xml",
                                                             My.Application.Info.DirectoryPath.ToString,
                                                             Tp_Pessoa,
                                                             Nr_ChaveNFE))
