@@ -68,6 +68,7 @@ Partial Public Class nfe
         Catch eGeral As Exception
             'CORRECAO PARA FECHAR ÚLTIMO XML ABERTO PARA GRAVACAO DE MENSAGEM DE ERRO
             Try
+                If gravaXMLDownload IsNot Nothing Then gravaXMLDownload.Close()
                 gravaXMLDownload = Nothing
             Catch eFecha As Exception
 
@@ -120,14 +121,14 @@ Partial Public Class nfe
                     Nr_CNPJ_Filial = Replace(Nr_CNPJ_Filial, "/", "")
                     Nr_CNPJ_Filial = Replace(Nr_CNPJ_Filial, "-", "")
 
-                    ' The offset comes from TimeSpan.ToString cut to its first 6 characters, for
-                    ' example -3 hours gives "-03:00:00" and becomes "-03:00". It is the offset in
+                    ' The offset is the local UTC offset written with the "zzz" format, for
+                    ' example -3 hours gives "-03:00". It is the offset in
                     ' force now, not on DT_CORRECAO.
                     Dim TimeZone As System.TimeZone = System.TimeZone.CurrentTimeZone
                     Dim Dt_Hr_Evento As String
 
                     ' //Formato: 2011-02-07T10:32:03-03:00
-                    Dt_Hr_Evento = Format(.Fields("DT_CORRECAO").Value, "yyyy-MM-dd") & "T" & Format(.Fields("HR_CORRECAO").Value, "HH:mm:ss") & Mid(TimeZone.GetUtcOffset(Now).ToString, 1, 6)
+                    Dt_Hr_Evento = Format(.Fields("DT_CORRECAO").Value, "yyyy-MM-dd") & "T" & Format(.Fields("HR_CORRECAO").Value, "HH:mm:ss") & Now.ToString("zzz")
 
                     ' The file name uses the Nr_Chave_CCe parameter, while the Id and chNFe use
                     ' NR_CHAVE_NFE from the row. The caller must pass a matching key for the file
@@ -201,6 +202,7 @@ Partial Public Class nfe
         Catch eGeral As Exception
             'CORRECAO PARA FECHAR ÚLTIMO XML ABERTO PARA GRAVACAO DE MENSAGEM DE ERRO
             Try
+                If gravaXMLCCe IsNot Nothing Then gravaXMLCCe.Close()
                 gravaXMLCCe = Nothing
             Catch eFecha As Exception
 
@@ -471,6 +473,7 @@ Partial Public Class nfe
         Catch eGeral As Exception
             'CORRECAO PARA FECHAR ÚLTIMO XML ABERTO PARA GRAVACAO DE MENSAGEM DE ERRO
             Try
+                If gravaXML_ManifestoDest IsNot Nothing Then gravaXML_ManifestoDest.Close()
                 gravaXML_ManifestoDest = Nothing
             Catch eFecha As Exception
 
