@@ -79,6 +79,7 @@ Partial Public Class nfe
 
                     Call MsgBox("Nenhum certificado válido foi encontrado com o Ds_Nome_Certificado informado: " + nomeCertificado + " Atenção", MsgBoxStyle.Critical, My.Application.Info.Title)
                     certificado_Cripto.Reset()
+                    Loading_Fim(False)
                     Exit Function
 
                 End If
@@ -107,7 +108,7 @@ Partial Public Class nfe
         Catch EX As System.Exception
 
             ' After the error is reported the function falls through and returns Nothing.
-            ' Loading_Fim is not reached on this path.
+            ' Trata_Erros ends the loading indicator on this path.
             Call Trata_Erros(EX.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, "", Nothing)
 
         End Try
@@ -298,6 +299,7 @@ Partial Public Class nfe
             store.Open(System.Security.Cryptography.X509Certificates.OpenFlags.OpenExistingOnly)
 
             Dim Certificados_Digitais As New System.Security.Cryptography.X509Certificates.X509Certificate2Collection(store.Certificates)
+            store.Close()
 
             Dim Certificados_Digitais_Validos As New System.Security.Cryptography.X509Certificates.X509Certificate2Collection(Certificados_Digitais.Find(System.Security.Cryptography.X509Certificates.X509FindType.FindByTimeValid, System.DateTime.Now, False))
             Dim Certificados_Digitais_Validos_Disponiveis As New System.Security.Cryptography.X509Certificates.X509Certificate2Collection(Certificados_Digitais.Find(System.Security.Cryptography.X509Certificates.X509FindType.FindByKeyUsage, System.Security.Cryptography.X509Certificates.X509KeyUsageFlags.DigitalSignature, False))
@@ -363,7 +365,6 @@ Partial Public Class nfe
 
                     End If
 
-                    store.Close()
                 End If
 
             End If
