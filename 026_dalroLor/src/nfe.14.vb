@@ -32,6 +32,8 @@ Partial Public Class nfe
             Dim Tp_Nota_NFe As String = ""
 
 
+            Try
+
             Do While Arqs_Xml.Read
 
                 If Arqs_Xml.Name = "retEnviNFe" Then
@@ -218,7 +220,7 @@ Partial Public Class nfe
                         frm_Principal.st_Status.Text = "Aguarde... Gravando Data e Hora de Retorno do Recibo do NF-e."
                         System.Windows.Forms.Application.DoEvents()
 
-                        Dt_Protocolo_NFE = Replace(Arqs_Xml.ReadElementString("dhRecbto"), "'", "''")
+                        Dt_Protocolo_NFE = Microsoft.VisualBasic.Left(Replace(Arqs_Xml.ReadElementString("dhRecbto"), "'", "''"), 19)
 
                         If [Nr_Tela_NFe] = 0 Then
                             CnBanco.Execute(" UPDATE DBO.TBL_NOTAS_EMITIDAS  " +
@@ -425,7 +427,9 @@ Partial Public Class nfe
 
             Loop
 
-            Arqs_Xml.Close()
+            Finally
+                Arqs_Xml.Close()
+            End Try
 
             Call GravarMD5NFE(Nr_Tela_NFe)
 
