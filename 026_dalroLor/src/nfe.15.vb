@@ -22,6 +22,7 @@ Partial Public Class nfe
     'NR_Tela_NFe = 16 - Frm_Notas_Faturamento_Simplificado
 
     Dim Arquivo As StreamWriter
+    Dim Reader As XmlTextReader = Nothing
 
     Try
       Try
@@ -42,8 +43,6 @@ Partial Public Class nfe
         End If
       Catch ex As Exception
       End Try
-
-      Dim Reader As XmlTextReader
 
       Dim DsRetorno As String = ""
       '-------------------------
@@ -1566,8 +1565,8 @@ Partial Public Class nfe
               MsgBox(DsRetorno, MsgBoxStyle.Critical, My.Application.Info.Title)
           End Select
 
-          If File.Exists(My.Application.Info.DirectoryPath & "\NFe\" & "Retorno_WS_" & Codigo_Usuario & ".xml") Then
-            File.Copy(My.Application.Info.DirectoryPath & "\NFe\" & "Retorno_WS_" & Codigo_Usuario & ".xml", My.Application.Info.DirectoryPath & "\NFe\Destinadas\" & "Retorno_WS_" & Codigo_Usuario & ".xml")
+          If File.Exists(My.Application.Info.DirectoryPath & "\NFCom\" & "Retorno_WS_" & Codigo_Usuario & ".xml") Then
+            File.Copy(My.Application.Info.DirectoryPath & "\NFCom\" & "Retorno_WS_" & Codigo_Usuario & ".xml", My.Application.Info.DirectoryPath & "\NFe\Destinadas\" & "Retorno_WS_" & Codigo_Usuario & ".xml")
           End If
 
         Case Else
@@ -1604,6 +1603,13 @@ Partial Public Class nfe
       Try
         Arquivo.Close()
         Arquivo = Nothing
+      Catch
+      End Try
+
+      Try
+        If Reader IsNot Nothing Then
+          Reader.Close()
+        End If
       Catch
       End Try
 
