@@ -27,6 +27,7 @@ Partial Public Class nfe
         Dim RsEventoNfe As New ADODB.Recordset
         Dim rsItensEvento As New ADODB.Recordset
 
+        Try
         RsEventoNfe.ActiveConnection = ConexaoBd.CnBanco
         ' CursorLocation must be set before the recordset is opened. A client cursor makes
         ' RecordCount return the real row count, which the checks below rely on.
@@ -625,6 +626,11 @@ Partial Public Class nfe
         ' The returned path is the file just written. A later call for the same NF-e key
         ' overwrites it.
         Return caminho
+
+        Finally
+            Fechar_Recordset(RsEventoNfe)
+            Fechar_Recordset(rsItensEvento)
+        End Try
 
     End Function
 
