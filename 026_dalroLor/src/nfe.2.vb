@@ -180,7 +180,7 @@ Partial Public Class nfe
                 MsgBox("Nenhuma Nota Fiscal Localizada para Consulta Retorno do Recibo NF-e." & vbCr & _
                         "Nota Fiscal Número: " & Mid(Nr_ChaveNFE, 26, 9), MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, My.Application.Info.Title)
 
-                Return ""
+                Nr_Recibo_NFe = ""
             Else
                 ' Branch and series may not make the document number unique. Rather than guess,
                 ' several matches give "" and no receipt is taken.
