@@ -651,10 +651,14 @@ Partial Public Class nfe
                     frm_Principal.st_Status.Text = "Aguarde... Atualizando Status de Retorno da NFCom."
 
                     Application.DoEvents()
-                    Call ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO SET CD_STATUS_NFE_RETORNO = " & Cd_Status & " WHERE CD_LANCAMENTO = " & frm_Notas_Faturamento.lbl_Cod.Text)
+                    If Nr_Tela_NFe = 1 Then
+                        Call ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO SET CD_STATUS_NFE_RETORNO = " & Cd_Status & " WHERE CD_LANCAMENTO = " & frm_Notas_Faturamento.lbl_Cod.Text)
+                    End If
 
                     'Atualiza o status de Retorno na NFCom
-                    Call ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_EMITIDAS SET CD_STATUS_NFE_RETORNO = " & Cd_Status & " WHERE CD_NOTA = " & frm_Outras_Notas.lbl_Cod.Text)
+                    If Nr_Tela_NFe = 0 Then
+                        Call ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_EMITIDAS SET CD_STATUS_NFE_RETORNO = " & Cd_Status & " WHERE CD_NOTA = " & frm_Outras_Notas.lbl_Cod.Text)
+                    End If
 
                 End If
 
@@ -669,19 +673,19 @@ Partial Public Class nfe
 
                         If Nr_Tela_NFe = 0 Then
 
-                            Call ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_EMITIDAS_CARTA_CORRECAO    SET CD_STATUS_RETORNO_CCE = " & Cd_Status_NFE & " WHERE CD_NOTA       = " & frm_Outras_Notas.lbl_Cod.Text)
+                            Call ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_EMITIDAS_CARTA_CORRECAO    SET CD_STATUS_RETORNO_CCE = " & Cd_Status_NFE & " WHERE CD_NOTA       = " & frm_Outras_Notas.lbl_Cod.Text & " AND CD_ITEM = " & frm_Outras_Notas_Carta_Correcao.ed_Item.Text)
 
                         End If
 
                         If Nr_Tela_NFe = 1 Then
 
-                            Call ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO_CARTA_CORRECAO SET CD_STATUS_RETORNO_CCE = " & Cd_Status_NFE & " WHERE CD_LANCAMENTO = " & frm_Notas_Faturamento.lbl_Cod.Text)
+                            Call ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO_CARTA_CORRECAO SET CD_STATUS_RETORNO_CCE = " & Cd_Status_NFE & " WHERE CD_LANCAMENTO = " & frm_Notas_Faturamento.lbl_Cod.Text & " AND CD_ITEM = " & frm_Notas_Faturamento_Carta_Correcao.ed_Item.Text)
 
                         End If
 
                         If Nr_Tela_NFe = 16 Then
 
-                            Call ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO_CARTA_CORRECAO SET CD_STATUS_RETORNO_CCE = " & Cd_Status_NFE & " WHERE CD_LANCAMENTO = " & frm_Notas_Faturamento_Simplificado.txt_Codigo.Text)
+                            Call ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO_CARTA_CORRECAO SET CD_STATUS_RETORNO_CCE = " & Cd_Status_NFE & " WHERE CD_LANCAMENTO = " & frm_Notas_Faturamento_Simplificado.txt_Codigo.Text & " AND CD_ITEM = " & frm_Notas_Faturamento_Carta_Correcao.ed_Item.Text)
 
                         End If
                     Case "retEventoMDe"
@@ -701,13 +705,13 @@ Partial Public Class nfe
 
                             End If
 
-                            If Nr_Tela_NFe = 1 And Variaveis.frm_Chamou = "frm_Notas_Faturamento_Simplificado" Then
+                            If Nr_Tela_NFe = 1 And Variaveis.frm_Chamou = "frm_Notas_Faturamento" Then
 
                                 Call ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO SET CD_STATUS_NFE_RETORNO = " & Cd_Status_NFE & ", CD_STATUS_NFE_RETORNO_EVENTO_CANCELAMENTO = " & Cd_Status_NFE & " WHERE CD_LANCAMENTO = " & frm_Notas_Faturamento.lbl_Cod.Text)
 
                             End If
 
-                            If Nr_Tela_NFe = 19 And Variaveis.frm_Chamou = "frm_Notas_Faturamento" Then
+                            If Nr_Tela_NFe = 19 And Variaveis.frm_Chamou = "frm_Notas_Faturamento_Simplificado" Then
 
                                 Call ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO SET CD_STATUS_NFE_RETORNO = " & Cd_Status_NFE & ", CD_STATUS_NFE_RETORNO_EVENTO_CANCELAMENTO = " & Cd_Status_NFE & " WHERE CD_LANCAMENTO = " & frm_Notas_Faturamento_Simplificado.txt_Codigo.Text)
 
@@ -715,7 +719,7 @@ Partial Public Class nfe
 
                             If Nr_Tela_NFe = 18 Then
 
-                                Call ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO SET CD_STATUS_NFE_RETORNO = 101, CD_STATUS_NFE_RETORNO_EVENTO_CANCELAMENTO = " & Cd_Status_NFE & " WHERE CD_LANCAMENTO = " & frm_Orcamentos_Balcao.Cod_LancamentoNFVenda)
+                                Call ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO SET " & If(Cd_Status = 135, "CD_STATUS_NFE_RETORNO = 101, ", "") & "CD_STATUS_NFE_RETORNO_EVENTO_CANCELAMENTO = " & Cd_Status_NFE & " WHERE CD_LANCAMENTO = " & frm_Orcamentos_Balcao.Cod_LancamentoNFVenda)
 
                             End If
                         End If
