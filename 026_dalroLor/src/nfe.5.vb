@@ -4,6 +4,8 @@ Partial Public Class nfe
 
     Sub Ler_XML_RetornoWS_Evento(ByVal Ds_WebService As String, ByVal Ds_Resposta_WS As String, ByVal Nr_Tela_NFe As Long, Optional ByVal nfcom As Boolean = False, Optional ByVal urlWebService As String = "")
 
+        Dim oXmlReader As XmlTextReader = Nothing
+
         Try
 
 
@@ -38,8 +40,6 @@ Partial Public Class nfe
             End If
 
             Threading.Thread.Sleep(200)
-
-            Dim oXmlReader As XmlTextReader
 
             If nfcom Then
                 oXmlReader = New XmlTextReader(RetornarCaminhoDoArquivoRetornoDaNfcom())
@@ -912,7 +912,7 @@ Partial Public Class nfe
                         End If
 
                         If Nr_Tela_NFe = 10 Then
-                            ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO SET DT_PROTOCOLO_NFE_CANCELAMENTO = CONVERT(DATETIME, '" & Replace(Mid(Dt_Protocolo_Retorno_Evento, 1, 19), "T", " ") & "', 102) WHERE CD_LANCAMENTO = " & frm_Pedidos_Faturamento_Agrupado.lbl_Codigo_Lancamento_NF.Text)
+                            ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_EMITIDAS   SET DT_PROTOCOLO_NFE_CANCELAMENTO = CONVERT(DATETIME, '" & Replace(Mid(Dt_Protocolo_Retorno_Evento, 1, 19), "T", " ") & "', 102) WHERE CD_NOTA       = " & frm_Pedidos_Faturamento_Agrupado.lbl_Codigo_Lancamento_NF.Text)
                         End If
 
                         If Nr_Tela_NFe = 13 Then
@@ -1178,6 +1178,8 @@ Partial Public Class nfe
             Call GravarMD5NFE(Nr_Tela_NFe)
 
         Catch s_Erro As Exception
+
+            If oXmlReader IsNot Nothing Then oXmlReader.Close()
 
             Trata_Erros(s_Erro.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, "", Nothing)
 
