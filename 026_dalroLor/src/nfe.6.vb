@@ -6,7 +6,7 @@ Partial Public Class nfe
 
     Private Sub AtualizarDadosCabecalhoConsultaGoias(Ds_WebService As String, Nr_Tela_NFe As Integer)
 
-        Dim result = Mivorio.Empresarial.Negocios.Faturamento.NotaVenda.RetornoConsultaNfeConversaoServico.ParsearArquivo(RetornarCaminhoDoArquivo(Ds_WebService, 0))
+        Dim result = Mivorio.Empresarial.Negocios.Faturamento.NotaVenda.RetornoConsultaNfeConversaoServico.ParsearArquivo(RetornarCaminhoDoArquivo(Ds_WebService, Nr_Tela_NFe))
 
         Validar_Status_Retorno_NFe(CInt(result.CodigoStatus), result.Motivo)
         Dim sql As String = ""
@@ -145,9 +145,10 @@ Partial Public Class nfe
         Dim msg = $"Situação Atual {result.CodigoStatus} {result.Motivo}"
         If CDbl(result.CodigoStatus) > 0 AndAlso
             Not {2, 6, 10, 14, 15, 17, 18, 8, 9}.Contains(Nr_Tela_NFe) Then
-            If CDbl(result.CodigoStatus) <= 112 AndAlso
-                Not {100, 103}.Contains(CInt(result.CodigoStatus)) Then
-                MsgBox(msg, MsgBoxStyle.Information, My.Application.Info.Title)
+            If CDbl(result.CodigoStatus) <= 112 Then
+                If Not {100, 103}.Contains(CInt(result.CodigoStatus)) Then
+                    MsgBox(msg, MsgBoxStyle.Information, My.Application.Info.Title)
+                End If
             Else
                 If _devolucaoRapida = False Then
                     MsgBox(msg, MsgBoxStyle.Critical, My.Application.Info.Title)
