@@ -99,6 +99,8 @@ Partial Public Class frm_Transportador_Veiculos_Detalhamento
             ' Moves focus off the field being typed in, so that field's own leave and validation
             ' handling can run before the checks below.
             SendKeys.Send("{TAB}")
+            ' A blank mileage is saved as 0, as leaving the field makes it.
+            Formata_Campos()
 
             frm_Principal.st_Status.Text = "Aguarde... Validando Campos Obrigatórios."
             System.Windows.Forms.Application.DoEvents()
@@ -143,8 +145,6 @@ Partial Public Class frm_Transportador_Veiculos_Detalhamento
                 .Fields("CD_USUARIOAT").Value = Codigo_Usuario
                 .Fields("CD_TRANSPORTADOR").Value = ed_Entidade.Text
                 .Fields("DS_VEICULO").Value = txt_Veiculo.Text
-                ' CDbl raises on empty or non-numeric mileage. The Catch then cancels the pending
-                ' row.
                 .Fields("NR_QUILOMETRAGEM").Value = CDbl(txt_Quilometragem.Text)
                 ' Blank optional text is stored as NULL, not as an empty string.
                 If Trim(txt_NrSerie.Text) <> "" Then
