@@ -226,6 +226,8 @@ Partial Public Class frm_Transportador_Veiculos
             ' moves focus off the current field so that field's leave handling runs before the
             ' values below are read.
             SendKeys.Send("{TAB}")
+            ' Blank numeric fields are saved as 0, as leaving them makes them.
+            Formata_Campos()
 
             ' Runs before the required-field checks, so an empty plate also reaches this check.
             If Verifica_Veiculo_Duplicado(txt_Placa.Text) = False Then Exit Sub
@@ -281,8 +283,6 @@ Partial Public Class frm_Transportador_Veiculos
                 .Fields("CD_USUARIOAT").Value = Codigo_Usuario
                 .Fields("CD_TRANSPORTADOR").Value = txt_Transportador.Text
                 .Fields("DS_VEICULO").Value = txt_Veiculo.Text
-                ' CDbl throws on empty or non-numeric text. The catch then cancels every field
-                ' already set on the row.
                 .Fields("NR_QUILOMETRAGEM").Value = CDbl(txt_Quilometragem.Text)
                 .Fields("NR_PESO_BRUTO").Value = CDbl(txt_NrPeso_Bruto.Text)
                 .Fields("X_SUGERIR_PESO_TARA_VEICULO").Value = cmb_SugerirTara.SelectedIndex
