@@ -124,6 +124,7 @@ Public Class frm_Transferencia_Almoxarifado_Numero_Serie
                     Case MsgBoxResult.Yes : Call Gravar()
                     Case MsgBoxResult.No
                         frm_Principal.ErrorProvider.Clear()
+                        formClosingEventArgs.Cancel = False
 
                         If formClosingEventArgs.CloseReason = CloseReason.MdiFormClosing Then MyBase.Dispose()
                 End Select
@@ -494,7 +495,7 @@ Public Class frm_Transferencia_Almoxarifado_Numero_Serie
     ''' <summary>
     ''' Renumbers CD_ITEM to 1..n for the rows of this launch and transfer item, closing the gap a
     ''' delete leaves. For example, rows 1, 2, 3 with 2 deleted become 1, 2. Numbers follow the
-    ''' order the rows come back in, because the query has no ORDER BY.
+    ''' current CD_ITEM order.
     ''' </summary>
     Private Sub AtualizarItem()
 
@@ -504,7 +505,7 @@ Public Class frm_Transferencia_Almoxarifado_Numero_Serie
 
             ' Uses a client-side recordset, so RecordCount holds the real row count before the
             ' loop.
-            IniciarRecordSet(rsItens, String.Format("SELECT * FROM TBL_TRANSFERENCIA_ALMOXARIFADO_NUMERO_SERIE WHERE CD_MATERIAL = {0} AND CD_ITEM_TRANSFERENCIA = {1} AND CD_LANCAMENTO = {2} AND CD_EMPRESA = {3} AND CD_FILIAL = {4}",
+            IniciarRecordSet(rsItens, String.Format("SELECT * FROM TBL_TRANSFERENCIA_ALMOXARIFADO_NUMERO_SERIE WHERE CD_MATERIAL = {0} AND CD_ITEM_TRANSFERENCIA = {1} AND CD_LANCAMENTO = {2} AND CD_EMPRESA = {3} AND CD_FILIAL = {4} ORDER BY CD_ITEM",
             ed_CodigoProduto.Text,
             ed_CodigoItem.Text,
             ed_CodigoLancamento.Text,
@@ -652,10 +653,10 @@ Public Class frm_Transferencia_Almoxarifado_Numero_Serie
 
         Try
 
-            ' With a numeric item code the shown record is reloaded. Otherwise the form returns to
-            ' new-entry state.
-            If IsNumeric(ed_CodigoItem.Text) Then
-                Codigo_Pesquisado = ed_CodigoItem.Text
+            ' With a numeric serial item number the shown record is reloaded. Otherwise the form
+            ' returns to new-entry state.
+            If IsNumeric(ed_IdSerie.Text) Then
+                Codigo_Pesquisado = BuscarIdSerie()
                 Localizar()
             Else
                 Type_Cast(Me)
@@ -808,7 +809,7 @@ Public Class frm_Transferencia_Almoxarifado_Numero_Serie
             End If
             IniciarMensagemStatusBar("Gravação Concluída com Sucesso.")
 
-            Codigo_Pesquisado = ed_IdSerie.Text
+            Codigo_Pesquisado = BuscarIdSerie()
             Localizar()
 
             Carrega_Grid_Itens()
@@ -822,11 +823,35 @@ Public Class frm_Transferencia_Almoxarifado_Numero_Serie
 
     End Sub
 
-    Private Sub Localizar()
+    ''' <summary>
+    ''' The CD_ID of the serial shown (its item number in ed_IdSerie), which Localizar looks up.
+    ''' </summary>
+    Private Function BuscarIdSerie() As Integer
+
+        Dim rsId As Recordset = Nothing
+        BuscarIdSerie = 0
 
         Try
+            rsId = Executar_Consulta("SELECT CD_ID FROM TBL_TRANSFERENCIA_ALMOXARIFADO_NUMERO_SERIE WHERE CD_MATERIAL = ? AND CD_ITEM_TRANSFERENCIA = ? AND CD_ITEM = ? AND CD_LANCAMENTO = ? AND CD_EMPRESA = ? AND CD_FILIAL = ?",
+            CLng(ed_CodigoProduto.Text),
+            CLng(ed_CodigoItem.Text),
+            CLng(ed_IdSerie.Text),
+            CLng(ed_CodigoLancamento.Text),
+            Codigo_Empresa,
+            Codigo_Filial)
 
-            Dim rs As ADODB.Recordset
+            If Not rsId.EOF Then BuscarIdSerie = Convert.ToInt32(rsId.Fields("CD_ID").Value)
+        Finally
+            Fechar_Recordset(rsId)
+        End Try
+
+    End Function
+
+    Private Sub Localizar()
+
+        Dim rs As ADODB.Recordset = Nothing
+
+        Try
 
             If Codigo_Pesquisado = 0 Then Exit Sub
 
@@ -876,6 +901,8 @@ Public Class frm_Transferencia_Almoxarifado_Numero_Serie
             IniciarMensagemStatusBar("Pronto.")
         Catch EX As Exception
             Trata_Erros(String.Format("{0}{1} Natureza do Evento: {2}", EX.Message, vbNewLine, MethodBase.GetCurrentMethod().Name), Name, Nothing)
+        Finally
+            Fechar_Recordset(rs)
         End Try
 
     End Sub
