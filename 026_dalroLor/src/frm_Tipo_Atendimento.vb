@@ -548,6 +548,7 @@ Fim:
             If Comando = 0 Then
 
                 If btn_Novo.Enabled = False Then
+                    frm_Principal.st_Status.Text = "Pronto."
                     Exit Sub
                 End If
 

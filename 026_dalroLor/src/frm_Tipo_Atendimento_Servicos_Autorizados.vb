@@ -498,7 +498,7 @@ Public Class frm_Tipo_Atendimento_Servicos_Autorizados
             ' disabled btn_Editar means an entry or edit is in progress. Load also calls it with
             ' 0. Comando 2 comes from Excluir after a delete.
             If Comando = 0 Then
-                If btn_Novo.Enabled = False Then Exit Sub
+                If btn_Novo.Enabled = False Then st_Status.Text = "Pronto." : Exit Sub
 
                 If btn_Editar.Enabled = False Then
                     If MsgBox("Salvar Registro?", MsgBoxStyle.Question +

@@ -185,7 +185,7 @@ Partial Public Class frm_Tipo_Documentos
             Application.DoEvents()
 
             If Comando = 0 Then
-                If btn_Novo.Enabled = False Then Exit Sub
+                If btn_Novo.Enabled = False Then frm_Principal.st_Status.Text = "Pronto." : Exit Sub
                 ' This reads as (btn_Editar.Enabled = False) = True, so the save prompt appears
                 ' only while Editar is disabled.
                 If btn_Editar.Enabled = False = True Then

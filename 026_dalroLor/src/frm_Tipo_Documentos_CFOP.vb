@@ -347,7 +347,7 @@ Public Class frm_Tipo_Documentos_CFOP
             Application.DoEvents()
 
             If Comando = 0 Then
-                If btn_Novo.Enabled = False Then Exit Sub
+                If btn_Novo.Enabled = False Then st_Status.Text = "Pronto." : Exit Sub
                 If btn_Editar.Enabled = False Then
                     If MsgBox("Salvar Registro?", vbYesNo + vbQuestion, My.Application.Info.Title) = vbYes Then
                         Gravar(0)

@@ -467,7 +467,7 @@ Public Class frm_Tipo_Embalagem
 
             If Comando = 0 Then
                 'Se o botão novo estiver habilitado então segue em frente para adicionar um novo registro
-                If btn_Novo.Enabled = False Then Exit Sub
+                If btn_Novo.Enabled = False Then frm_Principal.st_Status.Text = "Pronto." : Exit Sub
                 'Checa se o registro foi salvo
                 If btn_Editar.Enabled = False Then
                     If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then

@@ -465,7 +465,7 @@ Public Class frm_Tipo_Evento
             Application.DoEvents()
 
             If Comando = 0 Then
-                If btn_Novo.Enabled = False Then Exit Sub
+                If btn_Novo.Enabled = False Then frm_Principal.st_Status.Text = "Pronto." : Exit Sub
 
                 ' btn_Editar disabled means the screen is in new or edit mode.
                 If btn_Editar.Enabled = False Then

@@ -433,7 +433,7 @@ Public Class frm_Tipo_Orcamento
             ' Command 0 is the user's New action and offers to save an entry in progress; command
             ' 2 comes from Excluir and only closes the recordset.
             If Comando = 0 Then
-                If Not btn_Novo.Enabled Then Exit Sub
+                If Not btn_Novo.Enabled Then frm_Principal.st_Status.Text = "Pronto." : Exit Sub
 
                 If Not btn_Editar.Enabled Then
                     If MsgBox("Salvar Registro?", vbQuestion + vbYesNo, My.Application.Info.Title) = vbYes Then Call Gravar(0)

@@ -472,7 +472,7 @@ Public Class frm_Tipo_Pedido
             frm_Principal.st_Status.Text = "Aguarde... Adicionando Novo Registro."
             Application.DoEvents()
             If (Comando = 0) Then
-                If (btn_Novo.Enabled = False) Then Exit Sub
+                If (btn_Novo.Enabled = False) Then frm_Principal.st_Status.Text = "Pronto." : Exit Sub
                 'Verifica Se Algum Botao Foi Clicado (Diferente de Localizado)
                 If (btn_Editar.Enabled = False) Then
                     If (MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes) Then Gravar(0)

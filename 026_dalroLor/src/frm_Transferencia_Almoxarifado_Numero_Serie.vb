@@ -616,7 +616,7 @@ Public Class frm_Transferencia_Almoxarifado_Numero_Serie
             ' Excluir, skip both checks.
             If Comando = 0 Then
 
-                If Not btn_Novo.Enabled Then Exit Sub
+                If Not btn_Novo.Enabled Then IniciarMensagemStatusBar("Pronto.") : Exit Sub
 
                 If Not btn_Editar.Enabled Then
                     If MsgBox("Salvar Registro?", vbQuestion + vbYesNo, My.Application.Info.Title) = vbYes Then Call Gravar()

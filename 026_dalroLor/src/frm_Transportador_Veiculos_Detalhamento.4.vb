@@ -29,7 +29,7 @@ Partial Public Class frm_Transportador_Veiculos_Detalhamento
             ' vehicle recordset. Any other value skips both steps.
             If Comando = 0 Then
 
-                If Not btn_Novo.Enabled Then Exit Sub
+                If Not btn_Novo.Enabled Then frm_Principal.st_Status.Text = "Pronto." : Exit Sub
 
                 ' Item de Segurança caso seja chamado o Novo em edição
                 If Not btn_Editar.Enabled Then
