@@ -151,6 +151,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
                         ' throws into the Catch.
                         SQL = "SELECT DS_FILIAL FROM DBO.TBL_EMPRESAS_FILIAIS WHERE CD_FILIAL = " & CLng(txt_Filial_Permissao.Text)
                         Call Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rsBanco, SQL)
+                        Try
                         SQL = String.Empty
 
                         If .RecordCount = 0 Then
@@ -164,7 +165,9 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
                             Call Pesquisar(True)
                         End If
 
-                        .Close()
+                        Finally
+                            Call Fechar_Recordset(rsBanco)
+                        End Try
                         rsBanco = Nothing
                     End With
                 Else
