@@ -11,7 +11,11 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
 
     Private Sub btn_Salvar_Click(sender As Object, e As EventArgs) Handles btn_Salvar.Click
 
+        Dim Transacao_Aberta As Boolean = False
         Try
+            ' A failure in any step rolls back what the earlier steps wrote.
+            ConexaoBd.CnBanco.BeginTrans()
+            Transacao_Aberta = True
             Dim SQlDataAdapter As OleDbCommandBuilder
             ' The finance fields are saved from any tab once the Financeiro tab has loaded them.
             If Ds_Financeiro.Tables.Count > 0 Then
@@ -414,11 +418,14 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
                 Next
             End If
             '********************************************************************************************************
+            ConexaoBd.CnBanco.CommitTrans()
+            Transacao_Aberta = False
             MsgBox("DADOS ATUALIZADOS COM SUCESSO!", MsgBoxStyle.Information, My.Application.Info.Title)
             '**************
             Me.Close()
             '**************
         Catch ex As Exception
+            If Transacao_Aberta Then ConexaoBd.CnBanco.RollbackTrans()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name,
                 Nothing)
         End Try
