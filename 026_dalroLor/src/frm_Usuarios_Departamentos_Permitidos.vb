@@ -258,15 +258,13 @@ Public Class frm_Usuarios_Departamentos_Permitidos
                 Provider_Erro(frm_Principal.ErrorProvider, txt_Departamento, "Código do Departamento é Obrigatório.", ErrorIconAlignment.MiddleLeft)
             End If
             If IsNumeric(txt_Departamento.Text) = True Then
-                ' The duplicate-department check runs only for a new link, when lbl_ID is not yet
-                ' a number.
-                If Not IsNumeric(lbl_ID.Text) Then
-                    If Busca_Count("TBL_USUARIOS_DEPARTAMENTOS_PERMISSOES", "CD_CODUSUARIO = " & CLng(Val(ed_Usuario_Fluxo.Text)) & " AND CD_DEPARTAMENTO = " & txt_Departamento.Text) > 0 Then
-                        MsgBox("O Departamento Solicitado já esta vinculado para o Usuário Atual.", vbCritical, My.Application.Info.Title)
-                        Provider_Erro(frm_Principal.ErrorProvider, txt_Departamento, "Código do Departamento já esta vinculado para o Usuário Atual.", ErrorIconAlignment.MiddleLeft)
-                        txt_Departamento.Focus()
-                        Exit Sub
-                    End If
+                ' The duplicate-department check leaves out this link's own row, found by its item
+                ' number.
+                If Busca_Count("TBL_USUARIOS_DEPARTAMENTOS_PERMISSOES", "CD_CODUSUARIO = " & CLng(Val(ed_Usuario_Fluxo.Text)) & " AND CD_DEPARTAMENTO = " & txt_Departamento.Text & " AND CD_ITEM <> " & CLng(Val(ed_Item.Text))) > 0 Then
+                    MsgBox("O Departamento Solicitado já esta vinculado para o Usuário Atual.", vbCritical, My.Application.Info.Title)
+                    Provider_Erro(frm_Principal.ErrorProvider, txt_Departamento, "Código do Departamento já esta vinculado para o Usuário Atual.", ErrorIconAlignment.MiddleLeft)
+                    txt_Departamento.Focus()
+                    Exit Sub
                 End If
             End If
             ' Any error icon still on the form blocks the save, including icons set by the
@@ -284,9 +282,10 @@ Public Class frm_Usuarios_Departamentos_Permitidos
             Dim SQL As String
             With TbFluxograma
                 ' When a record was loaded, Localizar left this recordset open on that row of the
-                ' view, so the assignments below update it. When it is closed, it is opened on the
-                ' table with a filter on user 0, only to get a writable set of its columns for
-                ' AddNew.
+                ' view, so the assignments below update it. For a new entry it is closed first.
+                ' When it is closed, it is opened on the table with a filter on user 0, only to
+                ' get a writable set of its columns for AddNew.
+                If .State = 1 And Not IsNumeric(lbl_ID.Text) Then .Close()
                 If .State = 0 Then 'SE RECORDSET ESTIVER FECHADO
                     SQL = "SELECT * FROM DBO.TBL_USUARIOS_DEPARTAMENTOS_PERMISSOES WHERE (CD_CODUSUARIO = 0)"
                     .Open(SQL, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockPessimistic, -1)
@@ -381,6 +380,7 @@ Public Class frm_Usuarios_Departamentos_Permitidos
             '---------------------------------------------------------------------------------------------------------------------------
             '---APLICA AS PERMISSOES
             Controla_Botoes(4)
+            Loading_Fim(False)
 
             frm_Principal.st_Status.Text = "Pronto."
         Catch Exc As Exception
@@ -466,7 +466,7 @@ Public Class frm_Usuarios_Departamentos_Permitidos
         End Try
     End Sub
     ''' <summary>
-    ''' Renumbers this user's items 1, 2, 3... in the order the query returns the rows, so a
+    ''' Renumbers this user's items 1, 2, 3... in ascending order of their item number, so a
     ''' deletion leaves no gap. For example, items 1, 3 and 4 become 1, 2 and 3.
     ''' </summary>
     Private Sub Atualiza_Item()
