@@ -150,13 +150,11 @@ Public Class frm_Usuario_Email
                 Exit Sub
             End If
 
-            If lbl_Cod.Text = "" Then
-                Dim qtdRegistros As Integer = Funcoes.retornarValorConsulta(Of Integer)($"SELECT CD_EMAIL FROM TBL_USUARIO_EMAIL WHERE CD_FILIAL = {txtFilial.Text} AND CD_USUARIO = {codUsuario}", 0, False)
+            Dim qtdRegistros As Integer = Funcoes.retornarValorConsulta(Of Integer)($"SELECT CD_EMAIL FROM TBL_USUARIO_EMAIL WHERE CD_FILIAL = {txtFilial.Text} AND CD_USUARIO = {codUsuario} AND CD_EMAIL <> {Val(lbl_Cod.Text)}", 0, False)
 
-                If qtdRegistros > 0 Then
-                    MsgBox($"Já existe um email para o usuário {codUsuario} e filial {txtFilial.Text}", MsgBoxStyle.Information)
-                    Exit Sub
-                End If
+            If qtdRegistros > 0 Then
+                MsgBox($"Já existe um email para o usuário {codUsuario} e filial {txtFilial.Text}", MsgBoxStyle.Information)
+                Exit Sub
             End If
 
             With TbEmails
@@ -340,6 +338,8 @@ Public Class frm_Usuario_Email
             If Not Me.ActiveControl Is Nothing Then txt_DescCampo = Me.ActiveControl.Text
 
             Call Controla_Botoes(4)
+
+            Call Loading_Fim(False)
 
             My.Forms.frm_Principal.st_Status.Text = "Pronto."
         Catch ex As System.Exception
