@@ -468,6 +468,7 @@ Public Class frm_Usuarios_Fluxograma_Faturamento
             Call Carrega_Dados_Cabecalho()
             '-----------------------------------------------------------------------------------------------------------------
             Call Controla_Botoes(4)
+            Call Loading_Fim(False)
             frm_Principal.st_Status.Text = "Pronto."
             '-----------------------------------------------------------------------------------------------------------------
         Catch Exc As Exception
