@@ -279,6 +279,7 @@ Public Class frm_Usuarios_Grupo
                 Loading_Inicia(False)
 
                 Deleta_Dados("TBL_USUARIOS_GRUPO", "(CD_GRUPO = " & lbl_Cod.Text & ")")
+                Loading_Fim(False)
             Else
                 If MsgBox("Cancelar Cadastro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = MsgBoxResult.No Then
                     Exit Sub
@@ -451,6 +452,7 @@ Public Class frm_Usuarios_Grupo
 
             'Configura menus
             Controla_Botoes(4)
+            Loading_Fim(False)
 
             'Exibe mensagem
             frm_Principal.st_Status.Text = "Pronto."
