@@ -440,6 +440,8 @@ Public Class frm_Usuarios_Permissoes_Compras
 
                 Formata_Campos()
 
+                Call Loading_Fim(False)
+
                 frm_Principal.st_Status.Text = "Pronto."
 
             End With
