@@ -445,6 +445,7 @@ Public Class frm_Usuarios_Situacoes
             Call Carrega_Dados_Cabecalho()
 
             Call Controla_Botoes(4)
+            Call Loading_Fim(False)
 
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As System.Exception
