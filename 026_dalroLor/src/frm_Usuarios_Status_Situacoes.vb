@@ -191,7 +191,7 @@ Public Class frm_Usuarios_Status_Situacoes
             st_Status.Text = "Aguarde... Configurando Relatório."
             Application.DoEvents()
             Centra_Pesquisa_Sem_Maximizar(frm_Configuracoes_Impressao)
-            Ds_Formula_Relatorio = "{SEL_COMPRAS_SOLICITACAO.CD_CODUSUARIO} = " & ed_Usuario_Fluxo.Text
+            Ds_Formula_Relatorio = "{SEL_USUARIOS_STATUS_SITUACOES.CD_CODUSUARIO} = " & ed_Usuario_Fluxo.Text
             Centra_Relatorio("rel_Usuarios_Status_Situacoes.lay", "DADOS DOS STATUS DE SITUAÇÕES.", "Relatório de Status de Situações", Nothing, "", 0)
 
         Catch ex As Exception
@@ -295,10 +295,10 @@ Public Class frm_Usuarios_Status_Situacoes
                 Provider_Erro(frm_Principal.ErrorProvider, txt_Status_Situacao, "Código do Status é Obrigatório.", MiddleLeft)
             End If
 
-            ' The duplicate check runs only for new records, those with no ID yet. One user may
-            ' hold a given status code only once.
-            If IsNumeric(Me.txt_Status_Situacao.Text) = True AndAlso IsNumeric(Me.lbl_ID.Text) = False Then
-                If Busca_Count("TBL_USUARIOS_STATUS_SITUACOES", "CD_CODUSUARIO = " & CLng(Val(Me.ed_Usuario_Fluxo.Text)) & " AND CD_STATUS = " & Me.txt_Status_Situacao.Text) > 0 Then
+            ' The duplicate check leaves out the item being saved. One user may hold a given
+            ' status code only once.
+            If IsNumeric(Me.txt_Status_Situacao.Text) = True Then
+                If Busca_Count("TBL_USUARIOS_STATUS_SITUACOES", "CD_CODUSUARIO = " & CLng(Val(Me.ed_Usuario_Fluxo.Text)) & " AND CD_STATUS = " & Me.txt_Status_Situacao.Text & " AND CD_ITEM <> " & CLng(Val(Me.ed_Item.Text))) > 0 Then
                     MsgBox("O Status Solicitado já esta vinculado para o Usuário Atual.", MsgBoxStyle.Critical, My.Application.Info.Title)
                     Provider_Erro(frm_Principal.ErrorProvider, txt_Status_Situacao, "Código do Status já esta vinculado para o Usuário Atual.", MiddleLeft)
                     txt_Status_Situacao.Focus()                                             ' Coloca o Foco no Campo desejado.
@@ -430,6 +430,7 @@ Public Class frm_Usuarios_Status_Situacoes
             ' This runs after the fields are filled so that the snapshot taken inside
             ' Controla_Botoes(4) holds the loaded values.
             Controla_Botoes(4)
+            Loading_Fim(False)
 
             frm_Principal.st_Status.Text = "Pronto."
 
