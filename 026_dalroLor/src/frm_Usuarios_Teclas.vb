@@ -140,6 +140,9 @@ Public Class frm_Usuarios_Teclas
                     SQL = ""
                 End If
 
+                ' A user with no key row yet gets one.
+                If .BOF And .EOF Then .AddNew()
+
                 .Fields("CD_USUARIO").Value = frm_Usuarios.lbl_Cod.Text
                 ' Each combo's text, for example "F5", is translated to the key code that is
                 ' stored.
@@ -221,6 +224,7 @@ Public Class frm_Usuarios_Teclas
                 End If
             End With
             Call Controla_Botoes(4)
+            Call Loading_Fim(False)
             frm_Principal.st_Status.Text = "Pronto."
         Catch Ex As Exception
             Call Trata_Erros(Ex.Message & Chr(13) & Chr(10) & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
