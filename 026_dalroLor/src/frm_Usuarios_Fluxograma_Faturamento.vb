@@ -311,20 +311,18 @@ Public Class frm_Usuarios_Fluxograma_Faturamento
             If Not IsNumeric(txt_Status.Text) Then Call Provider_Erro(frm_Principal.ErrorProvider, txt_Status, "Código do Status é Obrigatório.", ErrorIconAlignment.MiddleLeft)
             '-----------------------------------------------------------------------------------------------------------------
             If IsNumeric(txt_Status.Text) Then
-                ' Only new rows are checked for a status already linked to this user. Saving an
-                ' existing row with a changed status skips this count.
-                If Not IsNumeric(lbl_ID.Text) Then
+                ' A status already linked to this user is refused; the row being saved is left out
+                ' by its item number.
+                '------------------------------------------------------------------------------------------------
+                If Busca_Count("TBL_USUARIOS_FLUXOGRAMA_FATURAMENTO", "CD_CODUSUARIO = " & Codigo_Usuario_Fluxo() & " AND CD_STATUS = " & Convert.ToInt64(txt_Status.Text.Trim()) & " AND CD_ITEM <> " & CLng(Val(ed_Item.Text))) > 0 Then
                     '------------------------------------------------------------------------------------------------
-                    If Busca_Count("TBL_USUARIOS_FLUXOGRAMA_FATURAMENTO", "CD_CODUSUARIO = " & Codigo_Usuario_Fluxo() & " AND CD_STATUS = " & Convert.ToInt64(txt_Status.Text.Trim())) > 0 Then
-                        '------------------------------------------------------------------------------------------------
-                        MsgBox("O Status Solicitado já esta vinculado para o Usuário Atual.", MsgBoxStyle.Critical, My.Application.Info.Title)
-                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Status, "Código do Status já esta vinculado para o Usuário Atual.", ErrorIconAlignment.MiddleLeft)
-                        txt_Status.Focus()
-                        Exit Sub
-                        '------------------------------------------------------------------------------------------------                 
-                    End If
-                    '-----------------------------------------------------------------------------------------------------------------
+                    MsgBox("O Status Solicitado já esta vinculado para o Usuário Atual.", MsgBoxStyle.Critical, My.Application.Info.Title)
+                    Call Provider_Erro(frm_Principal.ErrorProvider, txt_Status, "Código do Status já esta vinculado para o Usuário Atual.", ErrorIconAlignment.MiddleLeft)
+                    txt_Status.Focus()
+                    Exit Sub
+                    '------------------------------------------------------------------------------------------------                 
                 End If
+                '-----------------------------------------------------------------------------------------------------------------
             End If
             '-----------------------------------------------------------------------------------------------------------------
             If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) Then

@@ -305,7 +305,7 @@ Public Class frm_Usuarios_Permissoes_Compras
 
             If (IsNumeric(Me.txt_Produto.Text) = False) Then Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Produto, "Código do Status é Obrigatório.", ErrorIconAlignment.MiddleLeft)
 
-            If (IsNumeric(Me.txt_Produto.Text) = True) AndAlso (IsNumeric(Me.lbl_ID.Text) = False) AndAlso (Busca_Count("TBL_USUARIOS_PERMISSOES_COMPRAS", "CD_CODUSUARIO = " & CLng(Me.ed_Usuario_Fluxo.Text) & " AND CD_MATERIAL = " & Me.txt_Produto.Text) > 0) Then
+            If (IsNumeric(Me.txt_Produto.Text) = True) AndAlso (Busca_Count("TBL_USUARIOS_PERMISSOES_COMPRAS", "CD_CODUSUARIO = " & CLng(Me.ed_Usuario_Fluxo.Text) & " AND CD_MATERIAL = " & Me.txt_Produto.Text & " AND CD_ITEM <> " & CLng(Val(Me.ed_Item.Text))) > 0) Then
                 MsgBox("O Produto já esta vinculado para o Usuário Atual.", vbCritical, My.Application.Info.Title)
                 Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Produto, "Código do Produto já esta vinculado para o Usuário Atual.", ErrorIconAlignment.MiddleLeft)
                 Me.txt_Produto.Focus()

@@ -302,22 +302,20 @@ Public Class frm_Usuarios_Situacoes
                               ErrorIconAlignment.MiddleLeft)
             End If
 
-            ' The duplicate check runs only for a new entry (no numeric ID). Editing an existing
-            ' item is not checked here.
+            ' The duplicate check leaves out the item being saved, by its item number.
             If IsNumeric(txt_Status_Situacao.Text) Then
-                If Not IsNumeric(Me.lbl_ID.Text) Then
-                    If Busca_Count("TBL_USUARIOS_SITUACOES",
-                                   "CD_CODUSUARIO = " & CLng(Val(Me.ed_Usuario_Fluxo.Text)) &
-                                   " AND CD_STATUS = " & CLng(Val(Me.txt_Status_Situacao.Text))) > 0 Then
+                If Busca_Count("TBL_USUARIOS_SITUACOES",
+                               "CD_CODUSUARIO = " & CLng(Val(Me.ed_Usuario_Fluxo.Text)) &
+                               " AND CD_STATUS = " & CLng(Val(Me.txt_Status_Situacao.Text)) &
+                               " AND CD_ITEM <> " & CLng(Val(Me.ed_Item.Text))) > 0 Then
 
-                        MsgBox("O Status Solicitado já esta vinculado para o Usuário Atual.", vbCritical, My.Application.Info.Title)
-                        Call Provider_Erro(frm_Principal.ErrorProvider,
-                                           txt_Status_Situacao,
-                                           "Código do Status já esta vinculado para o Usuário Atual.",
-                                           ErrorIconAlignment.MiddleLeft)
-                        txt_Status_Situacao.Focus()
-                        Exit Sub
-                    End If
+                    MsgBox("O Status Solicitado já esta vinculado para o Usuário Atual.", vbCritical, My.Application.Info.Title)
+                    Call Provider_Erro(frm_Principal.ErrorProvider,
+                                       txt_Status_Situacao,
+                                       "Código do Status já esta vinculado para o Usuário Atual.",
+                                       ErrorIconAlignment.MiddleLeft)
+                    txt_Status_Situacao.Focus()
+                    Exit Sub
                 End If
             End If
             ' Any error icon still on the form, from these checks or from Validating, blocks the
