@@ -328,6 +328,7 @@ Public Class frm_Usuarios_Tipo_Eventos
                 End With
                 Carrega_Dados_Cabecalho()
                 Controla_Botoes(4)
+                Loading_Fim(False)
                 frm_Principal.st_Status.Text = "Pronto."
             End If
         Catch ex As Exception
