@@ -212,7 +212,7 @@ Public Class frm_Usuarios_Situacoes
             Call Centra_Pesquisa_Sem_Maximizar(frm_Configuracoes_Impressao)
 
             ' The report filter uses the user code shown in ed_Usuario_Fluxo.
-            Ds_Formula_Relatorio = "{SEL_COMPRAS_SOLICITACAO.CD_CODUSUARIO} = " & CLng(Val(Me.ed_Usuario_Fluxo.Text))
+            Ds_Formula_Relatorio = "{SEL_USUARIOS_STATUS_SITUACOES.CD_CODUSUARIO} = " & CLng(Val(Me.ed_Usuario_Fluxo.Text))
             Call Centra_Relatorio("rel_Usuarios_Status_Situacoes.lay", "DADOS DOS STATUS DE SITUAÇÕES.", "Relatório de Status de Situações")
 
         Catch ex As System.Exception
