@@ -424,10 +424,9 @@ Partial Public Class nfe
                 Dim tz As System.TimeZone
                 tz = System.TimeZone.CurrentTimeZone
                 Dim Data_Hora_Formatada As String = Busca_DataHora_Servidor(4)
-                ' Server date and time with the local machine's UTC offset appended. An offset of
-                ' -3 hours prints as "-03:00:00", and its first 6 characters give "-03:00" after
-                ' HH:mm:ss.
-                Data_Hora_Formatada = Format(CDate(Data_Hora_Formatada), "yyyy-MM-dd") & "T" & Format(CDate(Data_Hora_Formatada), "HH:mm:ss") & Mid(tz.GetUtcOffset(Now).ToString, 1, 6)
+                ' Server date and time with the local machine's UTC offset appended, written with
+                ' its sign by the "zzz" format: -3 hours gives "-03:00" after HH:mm:ss.
+                Data_Hora_Formatada = Format(CDate(Data_Hora_Formatada), "yyyy-MM-dd") & "T" & Format(CDate(Data_Hora_Formatada), "HH:mm:ss") & Now.ToString("zzz")
 
                 Dim xmlstreaming As String = My.Application.Info.DirectoryPath & "\NFe\Canceladas\" & Nr_ChaveNFE & "-ped-can.xml"
                 If File.Exists(xmlstreaming) Then File.Delete(xmlstreaming)

@@ -276,7 +276,7 @@ Partial Public Class nfe
                     ' Same date-time build as the billing correction letter. Date and time are
                     ' separate fields, and the offset is taken from the machine at the moment of
                     ' generation.
-                    Dt_Hr_Evento = Format(.Fields("DT_CORRECAO").Value, "yyyy-MM-dd") & "T" & Format(.Fields("HR_CORRECAO").Value, "HH:mm:ss") & Mid(TimeZone.GetUtcOffset(Now).ToString, 1, 6)
+                    Dt_Hr_Evento = Format(.Fields("DT_CORRECAO").Value, "yyyy-MM-dd") & "T" & Format(.Fields("HR_CORRECAO").Value, "HH:mm:ss") & Now.ToString("zzz")
 
                     Dim file As String = My.Application.Info.DirectoryPath + "\CCe\Geradas\ID110110" & Nr_Chave_CCe & ".xml"
                     If IO.File.Exists(file) = True Then
@@ -390,7 +390,7 @@ Partial Public Class nfe
 
                     ' Same date-time build as the correction letters. Here it uses DT_MANIFESTO
                     ' and HR_MANIFESTO, with the machine's current UTC offset.
-                    Dt_Hr_Manifesto = Format(.Fields("DT_MANIFESTO").Value, "yyyy-MM-dd") & "T" & Format(.Fields("HR_MANIFESTO").Value, "HH:mm:ss") & Mid(TimeZone.GetUtcOffset(Now).ToString, 1, 6)
+                    Dt_Hr_Manifesto = Format(.Fields("DT_MANIFESTO").Value, "yyyy-MM-dd") & "T" & Format(.Fields("HR_MANIFESTO").Value, "HH:mm:ss") & Now.ToString("zzz")
 
                     ' The name is "ID", then the event code, then Nr_Chave_MDe, for example
                     ' ID210210 followed by the key. Nr_Chave_MDe is used only here, not inside the
