@@ -50,7 +50,7 @@ Public Class FrmCteEventoPrestacaoServicoDesacordo
 
             ' //Formato: 2011-02-07T10:32:03-03:00
             Dim Agora As Date = Busca_DataHora_Servidor(4)
-            Dim Dt_Hr_Evento As String = Format(Agora, "yyyy-MM-dd") & "T" & Format(Agora, "HH:mm:ss") & Mid(System.TimeZone.CurrentTimeZone.GetUtcOffset(Now).ToString, 1, 6)
+            Dim Dt_Hr_Evento As String = Format(Agora, "yyyy-MM-dd") & "T" & Format(Agora, "HH:mm:ss") & Now.ToString("zzz")
 
             Dim Sequencia As String = "001"
             Dim Id As String = "ID610110" & Chave & Sequencia

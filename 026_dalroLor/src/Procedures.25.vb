@@ -433,7 +433,7 @@ Partial Public Module Procedures
                         If Replace(Ln_Arquivo, """", "").IndexOf("versao=1.10") >= 0 Then
                             ms.Write("<dhRecbto>" & xProtDataHora & "</dhRecbto>")
                         ElseIf Replace(Ln_Arquivo, """", "").IndexOf("versao=4.00") >= 0 Then
-                            ms.Write("<dhRecbto>" & xProtDataHora & Mid(UTCTimeZoneUsuario.GetUtcOffset(Now).ToString, 1, 6) & "</dhRecbto>")
+                            ms.Write("<dhRecbto>" & xProtDataHora & Now.ToString("zzz") & "</dhRecbto>")
                         Else
                             ms.Write("<dhRecbto>" & xProtDataHora & "</dhRecbto>")
                         End If

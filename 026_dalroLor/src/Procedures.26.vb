@@ -207,7 +207,7 @@ Partial Public Module Procedures
                 ' The result is an ISO date-time with offset, e.g. 15/01/2018 14:03:07 with an
                 ' offset of -03:00:00 gives "2018-01-15T14:03:07-03:00". The offset is the
                 ' machine's current one (Now), not the one in force on the protocol date.
-                X_DataHora = Mid(Replace(Format(CDate(rs_Aux.Fields("DT_PROTOCOLO_CCE").Value), "yyyy-MM-dd"), "/", "-"), 1, 10) & "T" & Mid(Format(CDate(rs_Aux.Fields("DT_PROTOCOLO_CCE").Value), "HH:mm:ss"), 1, 10) & Mid(tz.GetUtcOffset(Now).ToString, 1, 6)
+                X_DataHora = Mid(Replace(Format(CDate(rs_Aux.Fields("DT_PROTOCOLO_CCE").Value), "yyyy-MM-dd"), "/", "-"), 1, 10) & "T" & Mid(Format(CDate(rs_Aux.Fields("DT_PROTOCOLO_CCE").Value), "HH:mm:ss"), 1, 10) & Now.ToString("zzz")
                 X_Ambiente = rs_Aux.Fields("NR_AMBIENTE_CCE").Value
                 X_Versao = rs_Aux.Fields("DS_VERSAO_CCE").Value
                 X_CNPJ_CPF_Entidade = Replace(rs_Aux.Fields("NR_CPFCNPJ_ENTIDADE").Value, ".", "")

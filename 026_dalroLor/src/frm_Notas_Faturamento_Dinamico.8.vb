@@ -225,7 +225,7 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
                                                      1, Digito, C_Numerico, Cod_Lancamento_NF)
                     End If
 
-                    Dim dataHoraTrasnmissao = $"{Busca_DataHora_Servidor(3)}{Mid(TimeZone.CurrentTimeZone.GetUtcOffset(Now).ToString(), 1, 6)}"
+                    Dim dataHoraTrasnmissao = $"{Busca_DataHora_Servidor(3)}{Now.ToString("zzz")}"
                     oBj_NFCom.GerarXmlNFCom(chaveNFCom, Cod_Lancamento_NF, "Envio", oBj_Nfe.Ambiente_NFE(), dataHoraTrasnmissao)
 
                     Chave = chaveNFCom
