@@ -340,6 +340,7 @@ Partial Public Class nfe
         Catch eGeral As Exception
             'CORRECAO PARA FECHAR ÚLTIMO XML ABERTO PARA GRAVACAO DE MENSAGEM DE ERRO
             Try
+                If gravaXMLCCe IsNot Nothing Then gravaXMLCCe.Close()
                 gravaXMLCCe = Nothing
             Catch eFecha As Exception
 
