@@ -82,6 +82,7 @@ Partial Public Class nfe
 			Dim certStore1 As New X509Store("MY", StoreLocation.CurrentUser)
 			certStore1.Open(OpenFlags.OpenExistingOnly)
 			Dim certsCollection1 As X509Certificate2Collection = New X509Certificate2Collection(certStore1.Certificates)
+			certStore1.Close()
 			Dim filterCollectionFind1 As X509Certificate2Collection = New X509Certificate2Collection(certsCollection1.Find(X509FindType.FindByTimeValid, DateTime.Now, False))
 			Dim FilterCollectionFind2 As X509Certificate2Collection = New X509Certificate2Collection(certsCollection1.Find(X509FindType.FindByKeyUsage, X509KeyUsageFlags.DigitalSignature, False))
 
@@ -124,7 +125,6 @@ Partial Public Class nfe
 					Ler_XML_Consulta_Rapida(ws_nfeconsulta.nfeConsultaNF(Cabecalho, Dados), Nr_Tela_NFe)
 				End If
 
-					certStore1.Close()
 			End If
 
 			Loading_Fim(False)
