@@ -215,11 +215,11 @@ Partial Public Class nfe
                         frm_Principal.st_Status.Text = "Aguarde... Gravando Data e Hora de Retorno do Recibo da NF-e."
                         Application.DoEvents()
 
-                        Ds_Data_Hora_Retorno = Texto_Sql(Reader.ReadElementString("dhRecbto"))
+                        Ds_Data_Hora_Retorno = Texto_Sql(Microsoft.VisualBasic.Left(Reader.ReadElementString("dhRecbto"), 19))
                         If Nr_Tela_NFe = 0 Then
                             ' The 'T' between date and time in dhRecbto becomes a space so CONVERT
                             ' can read the text. Style 102 expects the date in year, month, day
-                            ' order. Any text after the time is passed through unchanged.
+                            ' order. The UTC offset after the time was cut off when it was read.
                             Call CnBanco.Execute(" UPDATE DBO.TBL_NOTAS_EMITIDAS   SET DT_PROTOCOLO_NFE = CONVERT(DATETIME, '" & Strings.Replace(Ds_Data_Hora_Retorno, "T", " ") & "', 102) WHERE CD_NOTA       = " & frm_Outras_Notas.lbl_Cod.Text)
                         End If
                         If Nr_Tela_NFe = 1 Then
@@ -395,7 +395,7 @@ Partial Public Class nfe
                         frm_Principal.st_Status.Text = "Aguarde... Gravando Data e Hora de Retorno do Recibo da NF-e."
                         Application.DoEvents()
 
-                        Ds_Data_Hora_Retorno = Texto_Sql(Reader.ReadElementString("dhRecbto"))
+                        Ds_Data_Hora_Retorno = Texto_Sql(Microsoft.VisualBasic.Left(Reader.ReadElementString("dhRecbto"), 19))
                         If Nr_Tela_NFe = 0 Then
                             Call CnBanco.Execute(" UPDATE DBO.TBL_NOTAS_EMITIDAS   SET DT_PROTOCOLO_NFE = CONVERT(DATETIME, '" & Strings.Replace(Ds_Data_Hora_Retorno, "T", " ") & "', 102) WHERE CD_NOTA       = " & frm_Outras_Notas.lbl_Cod.Text)
                         End If
@@ -613,7 +613,7 @@ Partial Public Class nfe
 
                         ' This date goes to DT_PROTOCOLO_NFE_CANCELAMENTO; DT_PROTOCOLO_NFE is
                         ' left as it was.
-                        Ds_Data_Hora_Retorno = Texto_Sql(Reader.ReadElementString("dhRecbto"))
+                        Ds_Data_Hora_Retorno = Texto_Sql(Microsoft.VisualBasic.Left(Reader.ReadElementString("dhRecbto"), 19))
                         If Nr_Tela_NFe = 0 Then
                             Call CnBanco.Execute(" UPDATE DBO.TBL_NOTAS_EMITIDAS   SET DT_PROTOCOLO_NFE_CANCELAMENTO = CONVERT(DATETIME, '" & Strings.Replace(Ds_Data_Hora_Retorno, "T", " ") & "', 102) WHERE CD_NOTA       = " & frm_Outras_Notas.lbl_Cod.Text)
                         End If

@@ -385,7 +385,7 @@ Partial Public Class nfe
           If Reader.Name = "dhRecbto" Then
             frm_Principal.st_Status.Text = "Aguarde... Gravando Data e Hora de Retorno do Recibo da NF-e."
             Application.DoEvents()
-            DT_Retorno_Autorizacao = Replace(Reader.ReadElementString("dhRecbto"), "'", "''")
+            DT_Retorno_Autorizacao = Microsoft.VisualBasic.Left(Replace(Reader.ReadElementString("dhRecbto"), "'", "''"), 19)
 
             If Nr_Tela_NFe = 0 Then
               CnBanco.Execute("UPDATE DBO.TBL_NOTAS_EMITIDAS    " &
@@ -739,7 +739,7 @@ Partial Public Class nfe
           If Reader.Name = "dhRecbto" Then
             frm_Principal.st_Status.Text = "Aguarde... Gravando Data e Hora de Retorno do Recibo da NF-e."
             Application.DoEvents()
-            DT_Retorno_Autorizacao = Replace(Reader.ReadElementString("dhRecbto"), "'", "''")
+            DT_Retorno_Autorizacao = Microsoft.VisualBasic.Left(Replace(Reader.ReadElementString("dhRecbto"), "'", "''"), 19)
 
             If Nr_Tela_NFe = 0 Then
               CnBanco.Execute("UPDATE DBO.TBL_NOTAS_EMITIDAS    " &
@@ -1175,7 +1175,7 @@ Partial Public Class nfe
           If Reader.Name = "dhRecbto" Then
             frm_Principal.st_Status.Text = "Aguarde... Gravando Data e Hora de Retorno do Recibo da NF-e."
             Application.DoEvents()
-            DT_Retorno_Autorizacao = Replace(Reader.ReadElementString("dhRecbto"), "'", "''")
+            DT_Retorno_Autorizacao = Microsoft.VisualBasic.Left(Replace(Reader.ReadElementString("dhRecbto"), "'", "''"), 19)
 
             If Nr_Tela_NFe = 0 Then
               CnBanco.Execute("UPDATE DBO.TBL_NOTAS_EMITIDAS    " &

@@ -313,7 +313,7 @@ Partial Public Class nfe
                         frm_Principal.st_Status.Text = "Aguarde... Gravando Data e Hora de Retorno do Recibo da NF-e."
                         Application.DoEvents()
 
-                        dhRecbto = Texto_SQL(xmlRet.ReadElementString("dhRecbto"))
+                        dhRecbto = Texto_SQL(Microsoft.VisualBasic.Left(xmlRet.ReadElementString("dhRecbto"), 19))
 
                         If Nr_Tela_NFe = 0 Then
 
@@ -618,7 +618,7 @@ Partial Public Class nfe
                         frm_Principal.st_Status.Text = "Aguarde... Gravando Data e Hora de Retorno do Recibo da NF-e."
                         Application.DoEvents()
 
-                        dhRecbto = Texto_SQL(xmlRet.ReadElementString("dhRecbto"))
+                        dhRecbto = Texto_SQL(Microsoft.VisualBasic.Left(xmlRet.ReadElementString("dhRecbto"), 19))
 
                         If Nr_Tela_NFe = 0 Then
 
@@ -985,7 +985,7 @@ Partial Public Class nfe
                         frm_Principal.st_Status.Text = "Aguarde... Gravando Data e Hora de Retorno do Recibo da NF-e."
                         Application.DoEvents()
 
-                        dhRecbto = Texto_SQL(xmlRet.ReadElementString("dhRecbto"))
+                        dhRecbto = Texto_SQL(Microsoft.VisualBasic.Left(xmlRet.ReadElementString("dhRecbto"), 19))
 
                         If Nr_Tela_NFe = 0 Then
 
