@@ -14,6 +14,7 @@ Partial Public Class nfe
     ''' value writes no invoice row but still builds and shows the message.
     ''' </summary>
     Public Sub Ler_XML_RetornoWS(ByVal Ds_Resposta_WS As String, ByVal Nr_Tela_NFe As Int64)
+        Dim Reader As System.Xml.XmlTextReader = Nothing
         Try
 
             Dim Ds_Mensagem_Retorno_WS As String = ""
@@ -36,7 +37,7 @@ Partial Public Class nfe
             System.Threading.Thread.Sleep(200)
 
             'Abre o XML criado anteriormente
-            Dim Reader As New System.Xml.XmlTextReader(My.Application.Info.DirectoryPath & "\NFe\Retorno_WS_" & Codigo_Usuario & ".xml")
+            Reader = New System.Xml.XmlTextReader(My.Application.Info.DirectoryPath & "\NFe\Retorno_WS_" & Codigo_Usuario & ".xml")
 
             ' Holds the last cStat read. It starts at 0, which is what the status update, the
             ' message icon and Cd_Status_Retorno_WS_Envio get when no cStat appears.
@@ -840,6 +841,7 @@ Partial Public Class nfe
             ' in the database, because they run one by one with no transaction. The message box,
             ' Retorno_WS_Envio, Cd_Status_Retorno_WS_Envio and GravarMD5NFE are all skipped. The
             ' two output fields keep whatever an earlier call left in them.
+            If Reader IsNot Nothing Then Reader.Close()
             Call Procedures.Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod.Name, "", Nothing)
         End Try
     End Sub

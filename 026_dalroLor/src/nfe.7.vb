@@ -5,6 +5,7 @@ Partial Public Class nfe
     Public Sub Ler_XML_RetornoWS_2(Ds_WebService As String, Ds_Resposta_WS As String, Nr_Tela_NFe As Long)
 
         Dim CaminhosArquivos As System.IO.StreamWriter
+        Dim xmlRet As XmlTextReader = Nothing
 
         Try
 
@@ -58,7 +59,7 @@ Partial Public Class nfe
 
             System.Threading.Thread.Sleep(200)
 
-            Dim xmlRet As New XmlTextReader(My.Application.Info.DirectoryPath + "\NFe\Retorno_WS_" & Codigo_Usuario & ".xml")
+            xmlRet = New XmlTextReader(My.Application.Info.DirectoryPath + "\NFe\Retorno_WS_" & Codigo_Usuario & ".xml")
             xmlRet.XmlResolver = Nothing
 
             cStat = 0
@@ -1486,6 +1487,8 @@ Partial Public Class nfe
                 CaminhosArquivos = Nothing
             Catch
             End Try
+
+            If xmlRet IsNot Nothing Then xmlRet.Close()
 
             Trata_Erros(ex.Message + vbCrLf + "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, "", Nothing)
 
