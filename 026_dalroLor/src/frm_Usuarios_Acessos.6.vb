@@ -9,20 +9,19 @@ Partial Class frm_Usuarios_Acessos
             CnBanco.BeginTrans()
             Transacao_Aberta = True
 
-            Select Case tab_Acessos.SelectedTab.Text
+            ' The financial limits are saved, whichever tab is showing, once the Financeiro tab has loaded them.
+            If Ds_Financeiro.Tables.Count > 0 Then
 
-                Case "Financeiro"
+                Formata_Campos()
 
-                    Formata_Campos()
+                CnBanco.Execute("UPDATE DBO.TBL_USUARIOS SET X_PESQUISA_TITULOS_CP = " & cmb_Pesquisa_TitulosCP.SelectedIndex & " WHERE CD_CODUSUARIO = " & frm_Usuarios.lbl_Cod.Text)
+                CnBanco.Execute("UPDATE DBO.TBL_USUARIOS SET X_PESQUISA_TITULOS_CR = " & cmb_Pesquisa_TitulosCR.SelectedIndex & " WHERE CD_CODUSUARIO = " & frm_Usuarios.lbl_Cod.Text)
+                CnBanco.Execute("UPDATE DBO.TBL_USUARIOS SET VL_MAXIMO_BAIXA_TITULOS_CP = " & Replace(CDbl(txt_VlMaximo_BaixaCP.Text), ",", ".") & " WHERE CD_CODUSUARIO = " & frm_Usuarios.lbl_Cod.Text)
+                CnBanco.Execute("UPDATE DBO.TBL_USUARIOS SET VL_MAXIMO_BAIXA_TITULOS_CR = " & Replace(CDbl(txt_VlMaximo_BaixaCR.Text), ",", ".") & " WHERE CD_CODUSUARIO = " & frm_Usuarios.lbl_Cod.Text)
+                CnBanco.Execute("UPDATE DBO.TBL_USUARIOS SET PR_MAXIMO_DESCONTO_FINANCEIRO = " & Replace(CDbl(txt_PrMaximo_Desconto.Text), ",", ".") & " WHERE CD_CODUSUARIO = " & frm_Usuarios.lbl_Cod.Text)
+                CnBanco.Execute("UPDATE DBO.TBL_USUARIOS SET VL_MAXIMO_DESCONTO_FINANCEIRO = " & Replace(CDbl(txt_VlMaximo_Desconto.Text), ",", ".") & " WHERE CD_CODUSUARIO = " & frm_Usuarios.lbl_Cod.Text)
 
-                    CnBanco.Execute("UPDATE DBO.TBL_USUARIOS SET X_PESQUISA_TITULOS_CP = " & cmb_Pesquisa_TitulosCP.SelectedIndex & " WHERE CD_CODUSUARIO = " & frm_Usuarios.lbl_Cod.Text)
-                    CnBanco.Execute("UPDATE DBO.TBL_USUARIOS SET X_PESQUISA_TITULOS_CR = " & cmb_Pesquisa_TitulosCR.SelectedIndex & " WHERE CD_CODUSUARIO = " & frm_Usuarios.lbl_Cod.Text)
-                    CnBanco.Execute("UPDATE DBO.TBL_USUARIOS SET VL_MAXIMO_BAIXA_TITULOS_CP = " & Replace(CDbl(txt_VlMaximo_BaixaCP.Text), ",", ".") & " WHERE CD_CODUSUARIO = " & frm_Usuarios.lbl_Cod.Text)
-                    CnBanco.Execute("UPDATE DBO.TBL_USUARIOS SET VL_MAXIMO_BAIXA_TITULOS_CR = " & Replace(CDbl(txt_VlMaximo_BaixaCR.Text), ",", ".") & " WHERE CD_CODUSUARIO = " & frm_Usuarios.lbl_Cod.Text)
-                    CnBanco.Execute("UPDATE DBO.TBL_USUARIOS SET PR_MAXIMO_DESCONTO_FINANCEIRO = " & Replace(CDbl(txt_PrMaximo_Desconto.Text), ",", ".") & " WHERE CD_CODUSUARIO = " & frm_Usuarios.lbl_Cod.Text)
-                    CnBanco.Execute("UPDATE DBO.TBL_USUARIOS SET VL_MAXIMO_DESCONTO_FINANCEIRO = " & Replace(CDbl(txt_VlMaximo_Desconto.Text), ",", ".") & " WHERE CD_CODUSUARIO = " & frm_Usuarios.lbl_Cod.Text)
-
-            End Select
+            End If
 
             If dgv_Acessos_Ajuda.IsCurrentCellDirty Or Ds_Ajuda.HasChanges Then
 
