@@ -350,7 +350,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
     Friend WithEvents Column17 As System.Windows.Forms.DataGridViewCheckBoxColumn
     Friend WithEvents Column18 As System.Windows.Forms.DataGridViewCheckBoxColumn
     Friend WithEvents Column19 As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents X_HABILITA_CAMPOS_NFE As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents X_HABILITA_CAMPOS_NFE As System.Windows.Forms.DataGridViewCheckBoxColumn
     Friend WithEvents NR_DIAS_ALTERAR_DADOS_NFE As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents DS_CAMPO_ORDENAR_NFE As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents DataGridViewTextBoxColumn13 As System.Windows.Forms.DataGridViewTextBoxColumn

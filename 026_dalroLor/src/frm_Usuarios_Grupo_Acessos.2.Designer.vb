@@ -212,7 +212,7 @@ Partial Class frm_Usuarios_Grupo_Acessos
         Me.Column17 = New System.Windows.Forms.DataGridViewCheckBoxColumn()
         Me.Column18 = New System.Windows.Forms.DataGridViewCheckBoxColumn()
         Me.Column19 = New System.Windows.Forms.DataGridViewTextBoxColumn()
-        Me.X_HABILITA_CAMPOS_NFE = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.X_HABILITA_CAMPOS_NFE = New System.Windows.Forms.DataGridViewCheckBoxColumn()
         Me.NR_DIAS_ALTERAR_DADOS_NFE = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.DS_CAMPO_ORDENAR_NFE = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.nav_Bar_NFE = New System.Windows.Forms.BindingNavigator(Me.components)
