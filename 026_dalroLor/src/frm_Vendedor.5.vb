@@ -170,7 +170,7 @@ Partial Public Class frm_Vendedor
                     .Fields("DS_LETRA").Value = txt_Letra.Text
                 End If
 
-                If Not IsDBNull(txt_Complemento.Text) Then
+                If Trim(txt_Complemento.Text) <> "" Then
                     .Fields("DS_COMPLEMENTO").Value = txt_Complemento.Text
                 Else
                     .Fields("DS_COMPLEMENTO").Value = DBNull.Value
