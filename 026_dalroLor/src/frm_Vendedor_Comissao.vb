@@ -722,10 +722,12 @@ Public Class frm_Vendedor_Comissao
             Select Case frm_Nome
                 Case "CHAMOU_CADASTRO"
                     ' When opened from another form's link with a code to find, the item is loaded
-                    ' directly. Localizar loads the header and grid itself, so the steps below are
-                    ' skipped.
+                    ' directly. Localizar loads the header and grid itself, so only the column
+                    ' setup and maximizing are done here and the steps below are skipped.
                     If Codigo_Pesquisado > 0 Then
+                        Alinha_Header()
                         Localizar()
+                        Me.WindowState = FormWindowState.Maximized
                         Exit Sub
                     End If
             End Select
