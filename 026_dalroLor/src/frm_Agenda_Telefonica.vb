@@ -1046,8 +1046,8 @@ Public Class frm_Agenda_Telefonica
                                                       txt_Telefone, _
                                                       "", _
                                                       ErrorIconAlignment.MiddleLeft)
-                    ElseIf Len(txt_Telefone.Text) = 11 Then
-                        txt_Telefone.Text = Mid(txt_Telefone.Text, 1, 4) & "-" & Mid(txt_Telefone.Text, 5, 11)
+                    Else
+                        txt_Telefone.Text = Mid(txt_Telefone.Text, 1, 4) & "-" & Mid(txt_Telefone.Text, 5)
 
                         Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, _
                                                       txt_Telefone, _

@@ -175,10 +175,10 @@ Partial Public Class frm_Clientes_Simplificado
                     txt_Telefone.Text = Mid(txt_Telefone.Text, 1, 4) + "-" + Mid(txt_Telefone.Text, 5, 8)
                     Provider_Erro(frm_Principal.ErrorProvider, txt_Telefone, "", ErrorIconAlignment.MiddleLeft)
                     Exit Sub
-                ElseIf Len(txt_Telefone.Text) = 11 Then
-                    ' For 11 characters, Mid(…, 5, 11) takes the remaining 7, so "12345678901"
+                Else
+                    ' For 9 or more characters, Mid(…, 5) takes the rest, so "12345678901"
                     ' becomes "1234-5678901".
-                    txt_Telefone.Text = Mid(txt_Telefone.Text, 1, 4) + "-" + Mid(txt_Telefone.Text, 5, 11)
+                    txt_Telefone.Text = Mid(txt_Telefone.Text, 1, 4) + "-" + Mid(txt_Telefone.Text, 5)
                     Provider_Erro(frm_Principal.ErrorProvider, txt_Telefone, "", ErrorIconAlignment.MiddleLeft)
                     Exit Sub
                 End If

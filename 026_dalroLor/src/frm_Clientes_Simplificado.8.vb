@@ -38,9 +38,9 @@ Partial Public Class frm_Clientes_Simplificado
                         txt_Celular.Text = Mid(txt_Celular.Text, 1, 5) & "-" & Mid(txt_Celular.Text, 6, 8)
                     Else
                         ' Any other length of at least 8 puts the dash after the fourth character,
-                        ' so "12345678" becomes "1234-5678". Mid with length 8 keeps at most eight
-                        ' characters after the dash.
-                        txt_Celular.Text = Mid(txt_Celular.Text, 1, 4) & "-" & Mid(txt_Celular.Text, 5, 8)
+                        ' so "12345678" becomes "1234-5678". Mid keeps the rest of the characters
+                        ' after the dash.
+                        txt_Celular.Text = Mid(txt_Celular.Text, 1, 4) & "-" & Mid(txt_Celular.Text, 5)
                     End If
                 End If
             Else

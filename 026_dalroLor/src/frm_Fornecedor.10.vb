@@ -378,10 +378,10 @@ Partial Public Class frm_Fornecedor
                         ' "1234-5678". Mid with length 8 just takes the rest.
                         txt_Telefone.Text = Mid(txt_Telefone.Text, 1, 4) & "-" & Mid(txt_Telefone.Text, 5, 8)
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_Telefone, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
-                    ElseIf Len(txt_Telefone.Text) = 11 Then
-                        ' Eleven characters are split after the fourth, for example "12345678901"
+                    Else
+                        ' Nine or more characters are split after the fourth, for example "12345678901"
                         ' becomes "1234-5678901".
-                        txt_Telefone.Text = Mid(txt_Telefone.Text, 1, 4) & "-" & Mid(txt_Telefone.Text, 5, 11)
+                        txt_Telefone.Text = Mid(txt_Telefone.Text, 1, 4) & "-" & Mid(txt_Telefone.Text, 5)
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_Telefone, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                     End If
                 End If

@@ -24,12 +24,12 @@ Partial Public Class frm_Fornecedor
                     e.Cancel = True
                 Else
                     ' Nine digits split 5-4, so "912345678" becomes "91234-5678". Any other length
-                    ' of 8 or more splits after the fourth digit, and Mid keeps at most 8 more
-                    ' characters, so "1234567890" becomes "1234-567890".
+                    ' of 8 or more splits after the fourth digit, and Mid keeps the rest, so
+                    ' "1234567890" becomes "1234-567890".
                     If Len(txt_Celular.Text) = 9 Then
                         txt_Celular.Text = Mid(txt_Celular.Text, 1, 5) & "-" & Mid(txt_Celular.Text, 6, 8)
                     Else
-                        txt_Celular.Text = Mid(txt_Celular.Text, 1, 4) & "-" & Mid(txt_Celular.Text, 5, 8)
+                        txt_Celular.Text = Mid(txt_Celular.Text, 1, 4) & "-" & Mid(txt_Celular.Text, 5)
                     End If
                     Provider_Erro(frm_Principal.ErrorProvider, txt_Celular, "", ErrorIconAlignment.MiddleLeft)
                 End If
@@ -64,7 +64,7 @@ Partial Public Class frm_Fornecedor
 
                     ' Fax has no nine-digit case and always splits after the fourth digit, so
                     ' "123456789" becomes "1234-56789".
-                    txt_Fax.Text = Mid(txt_Fax.Text, 1, 4) & "-" & Mid(txt_Fax.Text, 5, 8)
+                    txt_Fax.Text = Mid(txt_Fax.Text, 1, 4) & "-" & Mid(txt_Fax.Text, 5)
 
                     Provider_Erro(frm_Principal.ErrorProvider, txt_Fax, "", ErrorIconAlignment.MiddleLeft)
 

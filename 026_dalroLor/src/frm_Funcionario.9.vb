@@ -108,8 +108,8 @@ Partial Public Class frm_Funcionario
                 ElseIf Len(txt_Telefone.Text) = 8 Then
                     txt_Telefone.Text = Mid(txt_Telefone.Text, 1, 4) & "-" & Mid(txt_Telefone.Text, 5, 8)
                     Provider_Erro(frm_Principal.ErrorProvider, txt_Telefone, "", ErrorIconAlignment.MiddleLeft)
-                ElseIf Len(txt_Telefone.Text) = 11 Then
-                    txt_Telefone.Text = Mid(txt_Telefone.Text, 1, 4) & "-" & Mid(txt_Telefone.Text, 5, 11)
+                Else
+                    txt_Telefone.Text = Mid(txt_Telefone.Text, 1, 4) & "-" & Mid(txt_Telefone.Text, 5)
                     Provider_Erro(frm_Principal.ErrorProvider, txt_Telefone, "", ErrorIconAlignment.MiddleLeft)
                 End If
             Else
