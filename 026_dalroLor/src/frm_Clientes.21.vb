@@ -320,9 +320,10 @@ Partial Public Class frm_Clientes
                 ' one-based. For "SAO PAULO/SP", IndexOf gives 9, so the first argument is
                 ' Mid(text, 11, ...) = "SP" and the second is Mid(text, 1, 9) = "SAO PAULO". The
                 ' part after the slash is passed first.
-                Dim frm As New frmBuscarCep(Mid(Me.lbl_Cidade.Text, Me.lbl_Cidade.Text.IndexOf("/") + 2, Me.lbl_Cidade.Text.Length), Mid(Me.lbl_Cidade.Text, 1, Me.lbl_Cidade.Text.IndexOf("/")), Me.txt_Endereco.Text)
+                Using frm As New frmBuscarCep(Mid(Me.lbl_Cidade.Text, Me.lbl_Cidade.Text.IndexOf("/") + 2, Me.lbl_Cidade.Text.Length), Mid(Me.lbl_Cidade.Text, 1, Me.lbl_Cidade.Text.IndexOf("/")), Me.txt_Endereco.Text)
                 frm.FormOrigem = Me
                 frm.ShowDialog()
+                End Using
             End If
 
         Catch ex As Exception

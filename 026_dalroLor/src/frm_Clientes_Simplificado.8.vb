@@ -499,10 +499,11 @@ Partial Public Class frm_Clientes_Simplificado
                 ' and the text before it the second. For "Porto Alegre/RS", IndexOf gives 12, so
                 ' Mid(s, 14, ...) yields "RS" and Mid(s, 1, 12) yields "Porto Alegre". Without a
                 ' "/", IndexOf returns -1 and Mid with length -1 throws; the catch reports it.
-                Dim frm = New frmBuscarCep(Mid(lbl_Cidade.Text, lbl_Cidade.Text.IndexOf("/") + 2, lbl_Cidade.Text.Length), Mid(lbl_Cidade.Text, 1, lbl_Cidade.Text.IndexOf("/")), txt_Endereco.Text)
+                Using frm As New frmBuscarCep(Mid(lbl_Cidade.Text, lbl_Cidade.Text.IndexOf("/") + 2, lbl_Cidade.Text.Length), Mid(lbl_Cidade.Text, 1, lbl_Cidade.Text.IndexOf("/")), txt_Endereco.Text)
                 frm.FormOrigem = Me
                 ' FormOrigem is set before ShowDialog, which blocks until the dialog is closed.
                 frm.ShowDialog()
+                End Using
             End If
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name)

@@ -432,8 +432,9 @@ Partial Public Class frm_Fornecedor
             ' ALEGRE" as the second. IndexOf is zero-based and Mid is one-based, hence the +2 to
             ' skip past the slash. Without a slash the second Mid gets length -1 and throws, and
             ' the Catch below reports it.
-            Dim formBuscarCep = New frmBuscarCep(Mid(lbl_Cidade.Text, lbl_Cidade.Text.IndexOf("/") + 2, lbl_Cidade.Text.Length), Mid(lbl_Cidade.Text, 1, lbl_Cidade.Text.IndexOf("/")), txt_Endereco.Text) With {.FormOrigem = Me}
+            Using formBuscarCep As New frmBuscarCep(Mid(lbl_Cidade.Text, lbl_Cidade.Text.IndexOf("/") + 2, lbl_Cidade.Text.Length), Mid(lbl_Cidade.Text, 1, lbl_Cidade.Text.IndexOf("/")), txt_Endereco.Text) With {.FormOrigem = Me}
             formBuscarCep.ShowDialog()
+            End Using
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try

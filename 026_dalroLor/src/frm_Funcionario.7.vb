@@ -659,10 +659,11 @@ Partial Public Class frm_Funcionario
                 ' it. For "Joinville/SC", IndexOf is 9, so the first argument is "SC" and the
                 ' second is "Joinville". With no slash, Mid gets a length of -1 and throws, and
                 ' the Catch below reports it.
-                Dim frmPesquisar As New frmBuscarCep(Mid(lbl_Cidade.Text, lbl_Cidade.Text.IndexOf("/") + 2, lbl_Cidade.Text.Length), Mid(lbl_Cidade.Text, 1, lbl_Cidade.Text.IndexOf("/")), txt_Endereco.Text)
+                Using frmPesquisar As New frmBuscarCep(Mid(lbl_Cidade.Text, lbl_Cidade.Text.IndexOf("/") + 2, lbl_Cidade.Text.Length), Mid(lbl_Cidade.Text, 1, lbl_Cidade.Text.IndexOf("/")), txt_Endereco.Text)
                 frmPesquisar.FormOrigem = Me
 
                 frmPesquisar.ShowDialog()
+                End Using
 
             End If
 
