@@ -171,7 +171,7 @@ Partial Public Class frm_Funcionario
 
 				If Not IsDBNull(txt_Letra.Text) Then .Fields("DS_LETRA").Value = txt_Letra.Text
 
-				If Not IsDBNull(txt_Complemento.Text) Then
+				If Trim(txt_Complemento.Text) <> "" Then
 					.Fields("DS_COMPLEMENTO").Value = txt_Complemento.Text
 				Else
 					.Fields("DS_COMPLEMENTO").Value = DBNull.Value
