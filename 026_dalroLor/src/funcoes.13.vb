@@ -107,7 +107,7 @@ Partial Public Module Funcoes
                     If Convert.ToString(.Fields("NR_IE").Value) = "ISENTO" Then
                     End If
 
-                    Al_Percentual_Entidade = .Fields("AL_ICMS_DENTRO").Value
+                    Al_Percentual_Entidade = Convert.ToString(.Fields("AL_ICMS_DENTRO").Value)
 
                     ' The classification is taken only when its grade flag is True and the code is
                     ' not null. Otherwise Ds_Classificacao_Entidade stays unset and the general
