@@ -81,7 +81,10 @@ Partial Public Class frm_Importar_NFe_Produtos_Semelhantes
   Private Sub ObterEstoqueTotal()
     Try
 
-      If dgv_Estoque.RowCount <= 0 Then Exit Sub
+      If dgv_Estoque.RowCount <= 0 Then
+        dgv_Estoque_Totais.DataSource = Nothing
+        Exit Sub
+      End If
 
       frm_Principal.st_Status.Text = "Aguarde... Pesquisando Vendas do Material."
       Application.DoEvents()

@@ -290,9 +290,12 @@ Partial Public Class frm_PesqMateriais
     ''' </summary>
     Private Sub Get_Estoque_Total()
         Try
-            ' When the per-branch grid is empty nothing is queried, and dgv_Estoque_Totais keeps
-            ' whatever it was last bound to.
-            If dgv_Estoque.RowCount <= 0 Then Exit Sub
+            ' When the per-branch grid is empty nothing is queried, and dgv_Estoque_Totais is
+            ' cleared.
+            If dgv_Estoque.RowCount <= 0 Then
+                dgv_Estoque_Totais.DataSource = Nothing
+                Exit Sub
+            End If
             '-----------------------------------------------------------------------------------------------------
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Vendas do Material."
             Application.DoEvents()
