@@ -250,9 +250,9 @@ Partial Public Class frm_Transportador_Veiculos
     ''' so the check only runs once both a plate and a carrier are filled in.
     ''' </summary>
     Private Function Verifica_Veiculo_Duplicado(ByVal Nr_Placa As String) As Boolean
+        Dim RD_Dados As New Recordset
         Try
             If Trim(Nr_Placa) = "" Then Return True
-            Dim RD_Dados As New Recordset
             Dim SQL As String = String.Empty
             With RD_Dados
                 .ActiveConnection = CnBanco
@@ -279,19 +279,18 @@ Partial Public Class frm_Transportador_Veiculos
                     ' duplicate. Only the first matching vehicle code is shown, even when several
                     ' rows match.
                     If MsgBox("Placa já Cadastrada Para Esse Transportador Para o Veículo: " & .Fields.Item("CD_VEICULO").Value & vbCr & vbCr & "Confirma Cadastrar Placa Duplicada?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = vbYes Then
-                        .Close()
                         Return True
                     Else
-                        .Close()
                         Return False
                     End If
                 Else
-                    .Close()
                     Return True
                 End If
             End With
         Catch ex As System.Exception
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            Fechar_Recordset(RD_Dados)
         End Try
     End Function
     Private Sub txt_Placa_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Placa.Validating
