@@ -69,4 +69,19 @@ Partial Public Module Funcoes
         End Try
     End Function
 
+    ''' <summary>Texto para um filtro LIKE de DataView: * % [ ] casam literalmente e o apóstrofo é dobrado.</summary>
+    Public Function Escapa_Filtro(ByVal texto As String) As String
+        Dim sb As New System.Text.StringBuilder()
+        For Each c As Char In texto
+            Select Case c
+                Case "*"c, "%"c, "["c, "]"c
+                    sb.Append("[").Append(c).Append("]")
+                Case "'"c
+                    sb.Append("''")
+                Case Else
+                    sb.Append(c)
+            End Select
+        Next
+        Return sb.ToString()
+    End Function
 End Module

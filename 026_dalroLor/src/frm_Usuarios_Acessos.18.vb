@@ -132,7 +132,7 @@ Partial Public Class frm_Usuarios_Acessos
                         ' Single quotes are doubled so a typed apostrophe does not end the
                         ' RowFilter literal. For example, D'Agua becomes DS_FORMULARIO LIKE
                         ' '%D''Agua%'.
-                        Dv_Consulta.RowFilter = "DS_FORMULARIO LIKE '%" & frm_Usuarios_Grupo_Acessos.Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
+                        Dv_Consulta.RowFilter = "DS_FORMULARIO LIKE '%" & Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
                     Else
                         ' An empty search shows every row whose description is not empty. Rows
                         ' with an empty DS_FORMULARIO stay hidden even with no search text.
@@ -149,7 +149,7 @@ Partial Public Class frm_Usuarios_Acessos
                     End If
 
                     If Trim(txt_Localizar_Texto.Text) <> "" Then
-                        Dv_Consulta.RowFilter = "DS_FORMULARIO LIKE '%" & frm_Usuarios_Grupo_Acessos.Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
+                        Dv_Consulta.RowFilter = "DS_FORMULARIO LIKE '%" & Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
                     Else
                         Dv_Consulta.RowFilter = "DS_FORMULARIO <> ''"
                     End If
@@ -164,7 +164,7 @@ Partial Public Class frm_Usuarios_Acessos
                     End If
 
                     If Trim(txt_Localizar_Texto.Text) <> "" Then
-                        Dv_Consulta.RowFilter = "DS_FORMULARIO LIKE '%" & frm_Usuarios_Grupo_Acessos.Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
+                        Dv_Consulta.RowFilter = "DS_FORMULARIO LIKE '%" & Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
                     Else
                         Dv_Consulta.RowFilter = "DS_FORMULARIO <> ''"
                     End If
@@ -179,7 +179,7 @@ Partial Public Class frm_Usuarios_Acessos
                     End If
 
                     If Trim(txt_Localizar_Texto.Text) <> "" Then
-                        Dv_Consulta.RowFilter = "DS_FORMULARIO LIKE '%" & frm_Usuarios_Grupo_Acessos.Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
+                        Dv_Consulta.RowFilter = "DS_FORMULARIO LIKE '%" & Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
                     Else
                         Dv_Consulta.RowFilter = "DS_FORMULARIO <> ''"
                     End If
@@ -194,7 +194,7 @@ Partial Public Class frm_Usuarios_Acessos
                     End If
 
                     If Trim(txt_Localizar_Texto.Text) <> "" Then
-                        Dv_Consulta.RowFilter = "DS_FORMULARIO LIKE '%" & frm_Usuarios_Grupo_Acessos.Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
+                        Dv_Consulta.RowFilter = "DS_FORMULARIO LIKE '%" & Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
                     Else
                         Dv_Consulta.RowFilter = "DS_FORMULARIO <> ''"
                     End If
@@ -209,7 +209,7 @@ Partial Public Class frm_Usuarios_Acessos
                     End If
 
                     If Trim(txt_Localizar_Texto.Text) <> "" Then
-                        Dv_Consulta.RowFilter = "DS_FORMULARIO LIKE '%" & frm_Usuarios_Grupo_Acessos.Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
+                        Dv_Consulta.RowFilter = "DS_FORMULARIO LIKE '%" & Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
                     Else
                         Dv_Consulta.RowFilter = "DS_FORMULARIO <> ''"
                     End If
@@ -224,7 +224,7 @@ Partial Public Class frm_Usuarios_Acessos
                     End If
 
                     If Trim(txt_Localizar_Texto.Text) <> "" Then
-                        Dv_Consulta.RowFilter = "DS_FORMULARIO LIKE '%" & frm_Usuarios_Grupo_Acessos.Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
+                        Dv_Consulta.RowFilter = "DS_FORMULARIO LIKE '%" & Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
                     Else
                         Dv_Consulta.RowFilter = "DS_FORMULARIO <> ''"
                     End If
@@ -239,7 +239,7 @@ Partial Public Class frm_Usuarios_Acessos
                     End If
 
                     If Trim(txt_Localizar_Texto.Text) <> "" Then
-                        Dv_Consulta.RowFilter = "DS_FORMULARIO LIKE '%" & frm_Usuarios_Grupo_Acessos.Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
+                        Dv_Consulta.RowFilter = "DS_FORMULARIO LIKE '%" & Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
                     Else
                         Dv_Consulta.RowFilter = "DS_FORMULARIO <> ''"
                     End If
@@ -254,7 +254,7 @@ Partial Public Class frm_Usuarios_Acessos
                     End If
 
                     If Trim(txt_Localizar_Texto.Text) <> "" Then
-                        Dv_Consulta.RowFilter = "DS_FORMULARIO LIKE '%" & frm_Usuarios_Grupo_Acessos.Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
+                        Dv_Consulta.RowFilter = "DS_FORMULARIO LIKE '%" & Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
                     Else
                         Dv_Consulta.RowFilter = "DS_FORMULARIO <> ''"
                     End If
@@ -269,7 +269,7 @@ Partial Public Class frm_Usuarios_Acessos
                     End If
 
                     If Trim(txt_Localizar_Texto.Text) <> "" Then
-                        Dv_Consulta.RowFilter = "DS_FORMULARIO LIKE '%" & frm_Usuarios_Grupo_Acessos.Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
+                        Dv_Consulta.RowFilter = "DS_FORMULARIO LIKE '%" & Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
                     Else
                         Dv_Consulta.RowFilter = "DS_FORMULARIO <> ''"
                     End If
@@ -284,7 +284,7 @@ Partial Public Class frm_Usuarios_Acessos
                     End If
 
                     If Trim(txt_Localizar_Texto.Text) <> "" Then
-                        Dv_Consulta.RowFilter = "DS_FORMULARIO LIKE '%" & frm_Usuarios_Grupo_Acessos.Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
+                        Dv_Consulta.RowFilter = "DS_FORMULARIO LIKE '%" & Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
                     Else
                         Dv_Consulta.RowFilter = "DS_FORMULARIO <> ''"
                     End If
@@ -299,7 +299,7 @@ Partial Public Class frm_Usuarios_Acessos
                     End If
 
                     If Trim(txt_Localizar_Texto.Text) <> "" Then
-                        Dv_Consulta.RowFilter = "DS_FORMULARIO LIKE '%" & frm_Usuarios_Grupo_Acessos.Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
+                        Dv_Consulta.RowFilter = "DS_FORMULARIO LIKE '%" & Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
                     Else
                         Dv_Consulta.RowFilter = "DS_FORMULARIO <> ''"
                     End If

@@ -257,7 +257,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                         rows = New DataView(Ds_Ajuda.Tables(0))
                         If Trim(txt_Localizar_Texto.Text) <> "" Then
-                            rows.RowFilter = "DS_FORMULARIO LIKE '%" & frm_Usuarios_Grupo_Acessos.Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
+                            rows.RowFilter = "DS_FORMULARIO LIKE '%" & Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
                         Else
                             rows.RowFilter = "DS_FORMULARIO <> ''"
                         End If
@@ -271,7 +271,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                         rows = New DataView(Ds_Faturamento.Tables(0))
                         If Trim(txt_Localizar_Texto.Text) <> "" Then
-                            rows.RowFilter = "DS_FORMULARIO LIKE '%" & frm_Usuarios_Grupo_Acessos.Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
+                            rows.RowFilter = "DS_FORMULARIO LIKE '%" & Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
                         Else
                             rows.RowFilter = "DS_FORMULARIO <> ''"
                         End If
@@ -285,7 +285,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                         rows = New DataView(Ds_Financeiro.Tables(0))
                         If Trim(txt_Localizar_Texto.Text) <> "" Then
-                            rows.RowFilter = "DS_FORMULARIO LIKE '%" & frm_Usuarios_Grupo_Acessos.Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
+                            rows.RowFilter = "DS_FORMULARIO LIKE '%" & Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
                         Else
                             rows.RowFilter = "DS_FORMULARIO <> ''"
                         End If
@@ -299,7 +299,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                         rows = New DataView(Ds_Estoque.Tables(0))
                         If Trim(txt_Localizar_Texto.Text) <> "" Then
-                            rows.RowFilter = "DS_FORMULARIO LIKE '%" & frm_Usuarios_Grupo_Acessos.Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
+                            rows.RowFilter = "DS_FORMULARIO LIKE '%" & Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
                         Else
                             rows.RowFilter = "DS_FORMULARIO <> ''"
                         End If
@@ -313,7 +313,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                         rows = New DataView(Ds_Compras.Tables(0))
                         If Trim(txt_Localizar_Texto.Text) <> "" Then
-                            rows.RowFilter = "DS_FORMULARIO LIKE '%" & frm_Usuarios_Grupo_Acessos.Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
+                            rows.RowFilter = "DS_FORMULARIO LIKE '%" & Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
                         Else
                             rows.RowFilter = "DS_FORMULARIO <> ''"
                         End If
@@ -327,7 +327,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                         rows = New DataView(Ds_Gerenciador.Tables(0))
                         If Trim(txt_Localizar_Texto.Text) <> "" Then
-                            rows.RowFilter = "DS_FORMULARIO LIKE '%" & frm_Usuarios_Grupo_Acessos.Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
+                            rows.RowFilter = "DS_FORMULARIO LIKE '%" & Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
                         Else
                             rows.RowFilter = "DS_FORMULARIO <> ''"
                         End If
@@ -341,7 +341,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                         rows = New DataView(Ds_Contabilidade.Tables(0))
                         If Trim(txt_Localizar_Texto.Text) <> "" Then
-                            rows.RowFilter = "DS_FORMULARIO LIKE '%" & frm_Usuarios_Grupo_Acessos.Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
+                            rows.RowFilter = "DS_FORMULARIO LIKE '%" & Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
                         Else
                             rows.RowFilter = "DS_FORMULARIO <> ''"
                         End If
@@ -355,7 +355,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                         rows = New DataView(Ds_NFE.Tables(0))
                         If Trim(txt_Localizar_Texto.Text) <> "" Then
-                            rows.RowFilter = "DS_FORMULARIO LIKE '%" & frm_Usuarios_Grupo_Acessos.Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
+                            rows.RowFilter = "DS_FORMULARIO LIKE '%" & Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
                         Else
                             rows.RowFilter = "DS_FORMULARIO <> ''"
                         End If
@@ -369,7 +369,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                         rows = New DataView(Ds_Administracao.Tables(0))
                         If Trim(txt_Localizar_Texto.Text) <> "" Then
-                            rows.RowFilter = "DS_FORMULARIO LIKE '%" & frm_Usuarios_Grupo_Acessos.Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
+                            rows.RowFilter = "DS_FORMULARIO LIKE '%" & Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
                         Else
                             rows.RowFilter = "DS_FORMULARIO <> ''"
                         End If
@@ -383,7 +383,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                         rows = New DataView(Ds_CTE.Tables(0))
                         If Trim(txt_Localizar_Texto.Text) <> "" Then
-                            rows.RowFilter = "DS_FORMULARIO LIKE '%" & frm_Usuarios_Grupo_Acessos.Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
+                            rows.RowFilter = "DS_FORMULARIO LIKE '%" & Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
                         Else
                             rows.RowFilter = "DS_FORMULARIO <> ''"
                         End If
@@ -397,7 +397,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                         rows = New DataView(Ds_Agricola.Tables(0))
                         If Trim(txt_Localizar_Texto.Text) <> "" Then
-                            rows.RowFilter = "DS_FORMULARIO LIKE '%" & frm_Usuarios_Grupo_Acessos.Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
+                            rows.RowFilter = "DS_FORMULARIO LIKE '%" & Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
                         Else
                             rows.RowFilter = "DS_FORMULARIO <> ''"
                         End If
@@ -411,7 +411,7 @@ Partial Public Class frm_Usuarios_Acessos_Filiais
 
                         rows = New DataView(Ds_Exportacao.Tables(0))
                         If Trim(txt_Localizar_Texto.Text) <> "" Then
-                            rows.RowFilter = "DS_FORMULARIO LIKE '%" & frm_Usuarios_Grupo_Acessos.Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
+                            rows.RowFilter = "DS_FORMULARIO LIKE '%" & Escapa_Filtro(txt_Localizar_Texto.Text) & "%'"
                         Else
                             rows.RowFilter = "DS_FORMULARIO <> ''"
                         End If

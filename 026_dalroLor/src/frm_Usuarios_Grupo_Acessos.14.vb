@@ -273,21 +273,6 @@ Partial Public Class frm_Usuarios_Grupo_Acessos
         End Try
     End Sub
 
-    Friend Shared Function Escapa_Filtro(ByVal texto As String) As String
-        Dim sb As New System.Text.StringBuilder()
-        For Each c As Char In texto
-            Select Case c
-                Case "*"c, "%"c, "["c, "]"c
-                    sb.Append("[").Append(c).Append("]")
-                Case "'"c
-                    sb.Append("''")
-                Case Else
-                    sb.Append(c)
-            End Select
-        Next
-        Return sb.ToString()
-    End Function
-
     Private Sub btn_Localizar_Texto_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Localizar_Texto.Click
         Call Localizar_Grid()
     End Sub

@@ -261,7 +261,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
                     DsFat = New DataView(Ds_Ajuda.Tables(0))
 
                     If Trim(txt_Localizar_Texto.Text) <> "" Then
-                        DsFat.RowFilter = ("DS_FORMULARIO LIKE '%" & frm_Usuarios_Grupo_Acessos.Escapa_Filtro(txt_Localizar_Texto.Text) & "%'")
+                        DsFat.RowFilter = ("DS_FORMULARIO LIKE '%" & Escapa_Filtro(txt_Localizar_Texto.Text) & "%'")
                     Else
                         DsFat.RowFilter = ("DS_FORMULARIO <> ''")
                     End If
@@ -272,7 +272,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
                     DsFat = New DataView(Ds_Faturamento.Tables(0))
 
                     If Trim(txt_Localizar_Texto.Text) <> "" Then
-                        DsFat.RowFilter = ("DS_FORMULARIO LIKE '%" & frm_Usuarios_Grupo_Acessos.Escapa_Filtro(txt_Localizar_Texto.Text) & "%'")
+                        DsFat.RowFilter = ("DS_FORMULARIO LIKE '%" & Escapa_Filtro(txt_Localizar_Texto.Text) & "%'")
                     Else
                         DsFat.RowFilter = ("DS_FORMULARIO <> ''")
                     End If
@@ -284,7 +284,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
                     DsFat = New DataView(Ds_Financeiro.Tables(0))
 
                     If Trim(txt_Localizar_Texto.Text) <> "" Then
-                        DsFat.RowFilter = ("DS_FORMULARIO LIKE '%" & frm_Usuarios_Grupo_Acessos.Escapa_Filtro(txt_Localizar_Texto.Text) & "%'")
+                        DsFat.RowFilter = ("DS_FORMULARIO LIKE '%" & Escapa_Filtro(txt_Localizar_Texto.Text) & "%'")
                     Else
                         DsFat.RowFilter = ("DS_FORMULARIO <> ''")
                     End If
@@ -295,7 +295,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
                     DsFat = New DataView(Ds_Estoque.Tables(0))
 
                     If Trim(txt_Localizar_Texto.Text) <> "" Then
-                        DsFat.RowFilter = ("DS_FORMULARIO LIKE '%" & frm_Usuarios_Grupo_Acessos.Escapa_Filtro(txt_Localizar_Texto.Text) & "%'")
+                        DsFat.RowFilter = ("DS_FORMULARIO LIKE '%" & Escapa_Filtro(txt_Localizar_Texto.Text) & "%'")
                     Else
                         DsFat.RowFilter = ("DS_FORMULARIO <> ''")
                     End If
@@ -306,7 +306,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
                     DsFat = New DataView(Ds_Compras.Tables(0))
 
                     If Trim(txt_Localizar_Texto.Text) <> "" Then
-                        DsFat.RowFilter = ("DS_FORMULARIO LIKE '%" & frm_Usuarios_Grupo_Acessos.Escapa_Filtro(txt_Localizar_Texto.Text) & "%'")
+                        DsFat.RowFilter = ("DS_FORMULARIO LIKE '%" & Escapa_Filtro(txt_Localizar_Texto.Text) & "%'")
                     Else
                         DsFat.RowFilter = ("DS_FORMULARIO <> ''")
                     End If
@@ -317,7 +317,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
                     DsFat = New DataView(Ds_Gerenciador.Tables(0))
 
                     If Trim(txt_Localizar_Texto.Text) <> "" Then
-                        DsFat.RowFilter = ("DS_FORMULARIO LIKE '%" & frm_Usuarios_Grupo_Acessos.Escapa_Filtro(txt_Localizar_Texto.Text) & "%'")
+                        DsFat.RowFilter = ("DS_FORMULARIO LIKE '%" & Escapa_Filtro(txt_Localizar_Texto.Text) & "%'")
                     Else
                         DsFat.RowFilter = ("DS_FORMULARIO <> ''")
                     End If
@@ -328,7 +328,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
                     DsFat = New DataView(Ds_Contabilidade.Tables(0))
 
                     If Trim(txt_Localizar_Texto.Text) <> "" Then
-                        DsFat.RowFilter = ("DS_FORMULARIO LIKE '%" & frm_Usuarios_Grupo_Acessos.Escapa_Filtro(txt_Localizar_Texto.Text) & "%'")
+                        DsFat.RowFilter = ("DS_FORMULARIO LIKE '%" & Escapa_Filtro(txt_Localizar_Texto.Text) & "%'")
                     Else
                         DsFat.RowFilter = ("DS_FORMULARIO <> ''")
                     End If
@@ -339,7 +339,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
                     DsFat = New DataView(Ds_NFE.Tables(0))
 
                     If Trim(txt_Localizar_Texto.Text) <> "" Then
-                        DsFat.RowFilter = ("DS_FORMULARIO LIKE '%" & frm_Usuarios_Grupo_Acessos.Escapa_Filtro(txt_Localizar_Texto.Text) & "%'")
+                        DsFat.RowFilter = ("DS_FORMULARIO LIKE '%" & Escapa_Filtro(txt_Localizar_Texto.Text) & "%'")
                     Else
                         DsFat.RowFilter = ("DS_FORMULARIO <> ''")
                     End If
@@ -350,7 +350,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
                     DsFat = New DataView(Ds_Administracao.Tables(0))
 
                     If Trim(txt_Localizar_Texto.Text) <> "" Then
-                        DsFat.RowFilter = ("DS_FORMULARIO LIKE '%" & frm_Usuarios_Grupo_Acessos.Escapa_Filtro(txt_Localizar_Texto.Text) & "%'")
+                        DsFat.RowFilter = ("DS_FORMULARIO LIKE '%" & Escapa_Filtro(txt_Localizar_Texto.Text) & "%'")
                     Else
                         DsFat.RowFilter = ("DS_FORMULARIO <> ''")
                     End If
@@ -361,7 +361,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
                     DsFat = New DataView(Ds_CTE.Tables(0))
 
                     If Trim(txt_Localizar_Texto.Text) <> "" Then
-                        DsFat.RowFilter = ("DS_FORMULARIO LIKE '%" & frm_Usuarios_Grupo_Acessos.Escapa_Filtro(txt_Localizar_Texto.Text) & "%'")
+                        DsFat.RowFilter = ("DS_FORMULARIO LIKE '%" & Escapa_Filtro(txt_Localizar_Texto.Text) & "%'")
                     Else
                         DsFat.RowFilter = ("DS_FORMULARIO <> ''")
                     End If
@@ -372,7 +372,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
                     DsFat = New DataView(Ds_Agricola.Tables(0))
 
                     If Trim(txt_Localizar_Texto.Text) <> "" Then
-                        DsFat.RowFilter = ("DS_FORMULARIO LIKE '%" & frm_Usuarios_Grupo_Acessos.Escapa_Filtro(txt_Localizar_Texto.Text) & "%'")
+                        DsFat.RowFilter = ("DS_FORMULARIO LIKE '%" & Escapa_Filtro(txt_Localizar_Texto.Text) & "%'")
                     Else
                         DsFat.RowFilter = ("DS_FORMULARIO <> ''")
                     End If
@@ -383,7 +383,7 @@ Partial Public Class frm_Usuarios_Grupo_Acessos_Filiais
                     DsFat = New DataView(Ds_Exportacao.Tables(0))
 
                     If Trim(txt_Localizar_Texto.Text) <> "" Then
-                        DsFat.RowFilter = ("DS_FORMULARIO LIKE '%" & frm_Usuarios_Grupo_Acessos.Escapa_Filtro(txt_Localizar_Texto.Text) & "%'")
+                        DsFat.RowFilter = ("DS_FORMULARIO LIKE '%" & Escapa_Filtro(txt_Localizar_Texto.Text) & "%'")
                     Else
                         DsFat.RowFilter = ("DS_FORMULARIO <> ''")
                     End If
