@@ -285,7 +285,7 @@ Public Class frm_Usuarios_Departamentos_Permitidos
                 ' view, so the assignments below update it. For a new entry it is closed first.
                 ' When it is closed, it is opened on the table with a filter on user 0, only to
                 ' get a writable set of its columns for AddNew.
-                If .State = 1 And Not IsNumeric(lbl_ID.Text) Then .Close()
+                If Not IsNumeric(lbl_ID.Text) Then Fechar_Recordset(TbFluxograma)
                 If .State = 0 Then 'SE RECORDSET ESTIVER FECHADO
                     SQL = "SELECT * FROM DBO.TBL_USUARIOS_DEPARTAMENTOS_PERMISSOES WHERE (CD_CODUSUARIO = 0)"
                     .Open(SQL, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockPessimistic, -1)

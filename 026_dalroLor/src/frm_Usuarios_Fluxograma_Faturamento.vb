@@ -342,7 +342,7 @@ Public Class frm_Usuarios_Fluxograma_Faturamento
             '-----------------------------------------------------------------------------------------------------------------
             With TbFluxograma
                 ' A new entry is not added to the view row a load left open.
-                If .State = 1 And Not IsNumeric(lbl_ID.Text) Then .Close()
+                If Not IsNumeric(lbl_ID.Text) Then Fechar_Recordset(TbFluxograma)
                 ' State 0 means closed. The query matches CD_CODUSUARIO = 0 only to get an
                 ' updatable, pessimistic recordset to call AddNew on. It relies on the connection
                 ' and cursor location set in Load.

@@ -328,7 +328,7 @@ Public Class frm_Usuarios_Permissoes_Compras
             With TbFluxograma
 
                 ' A new entry is not added to the view row a load left open.
-                If .State = 1 And Not IsNumeric(Me.lbl_ID.Text) Then .Close()
+                If Not IsNumeric(Me.lbl_ID.Text) Then Fechar_Recordset(TbFluxograma)
                 If .State = 0 Then
                     Buffer = "SELECT * FROM DBO.TBL_USUARIOS_PERMISSOES_COMPRAS WHERE (CD_CODUSUARIO = 0)"
                     .Open(Buffer, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockPessimistic)

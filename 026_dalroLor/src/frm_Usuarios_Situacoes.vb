@@ -337,7 +337,7 @@ Public Class frm_Usuarios_Situacoes
                 ' gives a recordset to AddNew into. No connection is passed, so this depends on
                 ' the ActiveConnection set in Load. A new entry is not added to the view row a
                 ' load left open.
-                If .State = 1 And Not IsNumeric(Me.lbl_ID.Text) Then .Close()
+                If Not IsNumeric(Me.lbl_ID.Text) Then Fechar_Recordset(TbFluxograma)
                 If .State = ADODB.ObjectStateEnum.adStateClosed Then
 
                     ConsultaSQL = "SELECT * FROM DBO.TBL_USUARIOS_SITUACOES " & _

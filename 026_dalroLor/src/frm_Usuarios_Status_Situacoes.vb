@@ -324,7 +324,7 @@ Public Class frm_Usuarios_Status_Situacoes
                 'Verifica se o Recordset esta Vazio (0 = CLOSED);
                 'Se sim Popula o Recordset
                 ' A new entry is not added to the view row a load left open.
-                If .State = 1 And Not IsNumeric(Me.lbl_ID.Text) Then .Close()
+                If Not IsNumeric(Me.lbl_ID.Text) Then Fechar_Recordset(TbFluxograma)
                 If .State = 0 Then
                     ' This filter only opens the table so that AddNew has its fields to fill.
                     ' Whatever rows it returns are never moved to or written.

@@ -247,7 +247,7 @@ Public Class frm_Usuarios_Tipo_Eventos
             Dim SQL As String
             With TbFluxograma
                 ' A new entry is not added to the view row a load left open.
-                If .State = 1 And Not IsNumeric(lbl_ID.Text) Then .Close()
+                If Not IsNumeric(lbl_ID.Text) Then Fechar_Recordset(TbFluxograma)
                 If .State = 0 Then 'fechado
                     SQL = "SELECT * FROM DBO.TBL_USUARIOS_TIPO_EVENTOS WHERE (CD_CODUSUARIO = 0)"
                     .Open(SQL, , CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockPessimistic)
