@@ -155,7 +155,6 @@ Public Class frm_Usuarios_Visualiza_Permissoes
             Try
                 xPermissao = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "X_PERMITE_EDITAR_PERMISSOES_JANELAS", "TBL_USUARIOS", "CD_CODUSUARIO = " & Codigo_Usuario, "", "")
             Catch exPermissao As Exception
-                xPermissao = False
                 Call Trata_Erros(exPermissao.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             End Try
             If xPermissao = True Then
