@@ -1039,21 +1039,12 @@ Public Class frm_Agenda_Telefonica
                                                   ErrorIconAlignment.MiddleLeft)
                     e.Cancel = True
                 Else
-                    If Len(txt_Telefone.Text) = 8 Then
-                        txt_Telefone.Text = Mid(txt_Telefone.Text, 1, 4) & "-" & Mid(txt_Telefone.Text, 5, 8)
+                    txt_Telefone.Text = Mid(txt_Telefone.Text, 1, 4) & "-" & Mid(txt_Telefone.Text, 5)
 
-                        Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, _
-                                                      txt_Telefone, _
-                                                      "", _
-                                                      ErrorIconAlignment.MiddleLeft)
-                    Else
-                        txt_Telefone.Text = Mid(txt_Telefone.Text, 1, 4) & "-" & Mid(txt_Telefone.Text, 5)
-
-                        Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, _
-                                                      txt_Telefone, _
-                                                      "", _
-                                                      ErrorIconAlignment.MiddleLeft)
-                    End If
+                    Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, _
+                                                  txt_Telefone, _
+                                                  "", _
+                                                  ErrorIconAlignment.MiddleLeft)
                 End If
             Else
                 Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, _

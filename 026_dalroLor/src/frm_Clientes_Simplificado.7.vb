@@ -170,13 +170,8 @@ Partial Public Class frm_Clientes_Simplificado
                     Provider_Erro(frm_Principal.ErrorProvider, txt_Telefone, "Nr. de Telefone Informado é Inválido.", ErrorIconAlignment.MiddleLeft)
                     e.Cancel = True
                     Exit Sub
-                ElseIf Len(txt_Telefone.Text) = 8 Then
-                    ' For 8 characters, "12345678" becomes "1234-5678".
-                    txt_Telefone.Text = Mid(txt_Telefone.Text, 1, 4) + "-" + Mid(txt_Telefone.Text, 5, 8)
-                    Provider_Erro(frm_Principal.ErrorProvider, txt_Telefone, "", ErrorIconAlignment.MiddleLeft)
-                    Exit Sub
                 Else
-                    ' For 9 or more characters, Mid(…, 5) takes the rest, so "12345678901"
+                    ' For 8 or more characters, Mid(…, 5) takes the rest, so "12345678901"
                     ' becomes "1234-5678901".
                     txt_Telefone.Text = Mid(txt_Telefone.Text, 1, 4) + "-" + Mid(txt_Telefone.Text, 5)
                     Provider_Erro(frm_Principal.ErrorProvider, txt_Telefone, "", ErrorIconAlignment.MiddleLeft)

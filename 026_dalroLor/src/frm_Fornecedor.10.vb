@@ -373,17 +373,10 @@ Partial Public Class frm_Fornecedor
                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_Telefone, "Nr. de Telefone Informado é Inválido.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                     e.Cancel = True
                 Else
-                    If Len(txt_Telefone.Text) = 8 Then
-                        ' Eight characters are split 4+4, for example "12345678" becomes
-                        ' "1234-5678". Mid with length 8 just takes the rest.
-                        txt_Telefone.Text = Mid(txt_Telefone.Text, 1, 4) & "-" & Mid(txt_Telefone.Text, 5, 8)
-                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Telefone, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
-                    Else
-                        ' Nine or more characters are split after the fourth, for example "12345678901"
-                        ' becomes "1234-5678901".
-                        txt_Telefone.Text = Mid(txt_Telefone.Text, 1, 4) & "-" & Mid(txt_Telefone.Text, 5)
-                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Telefone, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
-                    End If
+                    ' Eight or more characters are split after the fourth, for example "12345678901"
+                    ' becomes "1234-5678901".
+                    txt_Telefone.Text = Mid(txt_Telefone.Text, 1, 4) & "-" & Mid(txt_Telefone.Text, 5)
+                    Call Provider_Erro(frm_Principal.ErrorProvider, txt_Telefone, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                 End If
             Else
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_Telefone, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)

@@ -105,9 +105,6 @@ Partial Public Class frm_Funcionario
                 If Len(txt_Telefone.Text) < 8 Then
                     Provider_Erro(frm_Principal.ErrorProvider, txt_Telefone, "Nr. de Telefone Informado é Inválido.", ErrorIconAlignment.MiddleLeft)
                     e.Cancel = True
-                ElseIf Len(txt_Telefone.Text) = 8 Then
-                    txt_Telefone.Text = Mid(txt_Telefone.Text, 1, 4) & "-" & Mid(txt_Telefone.Text, 5, 8)
-                    Provider_Erro(frm_Principal.ErrorProvider, txt_Telefone, "", ErrorIconAlignment.MiddleLeft)
                 Else
                     txt_Telefone.Text = Mid(txt_Telefone.Text, 1, 4) & "-" & Mid(txt_Telefone.Text, 5)
                     Provider_Erro(frm_Principal.ErrorProvider, txt_Telefone, "", ErrorIconAlignment.MiddleLeft)

@@ -340,13 +340,8 @@ Partial Public Class frm_Vendedor
                 If Len(txt_Telefone.Text) < 8 Then
                     Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Telefone, "Nr. de Telefone Informado é Inválido.", ErrorIconAlignment.MiddleLeft)
                     e.Cancel = True
-                ElseIf Len(txt_Telefone.Text) = 8 Then
-                    ' Eight digits split 4+4, e.g. "12345678" becomes "1234-5678". Longer values
-                    ' go to the branch below.
-                    txt_Telefone.Text = Mid(txt_Telefone.Text, 1, 4) & "-" & Mid(txt_Telefone.Text, 5, 8)
-                    Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Telefone, "", ErrorIconAlignment.MiddleLeft)
                 Else
-                    ' Nine or more digits split after four, e.g. "12345678901" becomes
+                    ' Eight or more digits split after four, e.g. "12345678901" becomes
                     ' "1234-5678901", because Mid takes whatever is left after position 5.
                     txt_Telefone.Text = Mid(txt_Telefone.Text, 1, 4) & "-" & Mid(txt_Telefone.Text, 5)
                     Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Telefone, "", ErrorIconAlignment.MiddleLeft)
