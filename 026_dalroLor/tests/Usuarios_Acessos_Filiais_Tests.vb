@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports dalroLor
 
 ''' <summary>
@@ -22,8 +21,7 @@ Public Class Usuarios_Acessos_Filiais_Tests
                         Tela_Teste.Achar(Of TabControl)(Tela, "tab_Acessos").SelectedTab = Tela_Teste.Achar(Of TabPage)(Tela, "tab_Faturamento")
                         Tela_Teste.Chamar(Tela, "btn_Todos_Click", Nothing, EventArgs.Empty)
                     End Using
-                    Dim Menu = CType(GetType(frm_Principal).GetProperty("menu", BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Tela_Teste.Principal()), MenuStrip)
-                    Menu_Habilitado = Menu.Enabled
+                    Menu_Habilitado = Tela_Teste.Achar(Of MenuStrip)(CType(Tela_Teste.Principal(), Form), "menu").Enabled
                 Finally
                     Tela_Teste.Definir_Principal(Nothing)
                 End Try

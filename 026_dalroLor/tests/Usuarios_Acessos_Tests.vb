@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports dalroLor
 
 ''' <summary>
@@ -15,10 +14,6 @@ Public Class Usuarios_Acessos_Tests
         Return Tela
     End Function
 
-    Private Shared Function Menu_Principal_Liberado() As Boolean
-        Return CType(GetType(frm_Principal).GetProperty("menu", BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Tela_Teste.Principal()), Control).Enabled
-    End Function
-
     <Fact>
     Public Sub Visualizar_com_a_grade_da_aba_vazia_libera_o_menu_principal()
         Dim Liberado As Boolean = False
@@ -28,7 +23,7 @@ Public Class Usuarios_Acessos_Tests
                 Using Tela = Tela_Na_Aba("Ajuda")
                     Tela_Teste.Chamar(Tela, "btn_Visualizar_Click", Tela, EventArgs.Empty)
                 End Using
-                Liberado = Menu_Principal_Liberado()
+                Liberado = Tela_Teste.Achar(Of MenuStrip)(CType(Tela_Teste.Principal(), Form), "menu").Enabled
                 Tela_Teste.Definir_Principal(Nothing)
             End Sub)
         Assert.True(Liberado)
