@@ -150,6 +150,7 @@ Partial Public Class nfe
 
 			frm_Principal.st_Status.Text = "Aguarde... Consultando Código do Estado/UF."
 			System.Windows.Forms.Application.DoEvents()
+			frm_Principal.st_Status.Text = "Pronto."
 
 			If UF = "RO" Then
 				Return 11
@@ -206,8 +207,6 @@ Partial Public Class nfe
 			ElseIf UF = "DF" Then
 				Return 53
 			End If
-
-			frm_Principal.st_Status.Text = "Pronto."
 
 		Catch ex As Exception
 			Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, "", Nothing)
@@ -335,6 +334,8 @@ Partial Public Class nfe
 			MsgBox("FALHA NA VALIDAÇÃO DA NF-e" & vbNewLine & _
 						"Descrição da Falha: " & ex.Message, MsgBoxStyle.Critical, My.Application.Info.Title)
 			Return False
+		Finally
+			If schemaReader IsNot Nothing Then schemaReader.Close()
 		End Try
 
 	End Function
