@@ -55,10 +55,14 @@ Partial Public Class nfe
             Application.DoEvents()
             ' The bytes stored in the database are read back from this file, not from the memory
             ' stream below. The JPEG on disk is therefore the source for the record.
-            Bar128.CreateDrawingImage(System.Drawing.Color.Black, System.Drawing.Color.White).Save(nomeArquivo, ImageFormat.Jpeg)
-            Dim Imagem As System.Drawing.Image = Bar128.CreateDrawingImage(System.Drawing.Color.Black, System.Drawing.Color.White)
-            Dim ms As New System.IO.MemoryStream()
-            Imagem.Save(ms, System.Drawing.Imaging.ImageFormat.Jpeg)
+            Using ImagemArquivo As System.Drawing.Image = Bar128.CreateDrawingImage(System.Drawing.Color.Black, System.Drawing.Color.White)
+                ImagemArquivo.Save(nomeArquivo, ImageFormat.Jpeg)
+            End Using
+            Using Imagem As System.Drawing.Image = Bar128.CreateDrawingImage(System.Drawing.Color.Black, System.Drawing.Color.White)
+                Using ms As New System.IO.MemoryStream()
+                    Imagem.Save(ms, System.Drawing.Imaging.ImageFormat.Jpeg)
+                End Using
+            End Using
             Thread.Sleep(200)
 
             frm_Principal.st_Status.Text = "Aguarde... Gravando Código de Barras."
@@ -135,10 +139,14 @@ Partial Public Class nfe
 
             frm_Principal.st_Status.Text = "Aguarde... Gerando Código de Barras."
             Application.DoEvents()
-            Bar128.CreateDrawingImage(System.Drawing.Color.Black, System.Drawing.Color.White).Save(nomeArquivo, ImageFormat.Jpeg)
-            Dim Imagem As System.Drawing.Image = Bar128.CreateDrawingImage(System.Drawing.Color.Black, System.Drawing.Color.White)
-            Dim ms As New System.IO.MemoryStream()
-            Imagem.Save(ms, System.Drawing.Imaging.ImageFormat.Jpeg)
+            Using ImagemArquivo As System.Drawing.Image = Bar128.CreateDrawingImage(System.Drawing.Color.Black, System.Drawing.Color.White)
+                ImagemArquivo.Save(nomeArquivo, ImageFormat.Jpeg)
+            End Using
+            Using Imagem As System.Drawing.Image = Bar128.CreateDrawingImage(System.Drawing.Color.Black, System.Drawing.Color.White)
+                Using ms As New System.IO.MemoryStream()
+                    Imagem.Save(ms, System.Drawing.Imaging.ImageFormat.Jpeg)
+                End Using
+            End Using
             Thread.Sleep(200)
 
             frm_Principal.st_Status.Text = "Aguarde... Gravando Código de Barras."
@@ -239,9 +247,9 @@ Partial Public Class nfe
             End If
 
             If Nr_Tela_NFe = 3 Then
-                ' The alias keeps the field name IM_XML_CANCELAMENTO used at the assignment below,
-                ' but the update lands in the IM_XML column of the distribution row.
-                VI_Sql = "SELECT IM_XML AS IM_XML_CANCELAMENTO FROM DBO.TMP_NFE_DISTRIBUICAO  WHERE (CD_ID         = " & Cd_Lancamento & ")"
+                ' The update lands in the IM_XML_CANCELAMENTO column of the distribution row, the
+                ' column read back when the cancellation XML is opened.
+                VI_Sql = "SELECT IM_XML_CANCELAMENTO FROM DBO.TMP_NFE_DISTRIBUICAO  WHERE (CD_ID         = " & Cd_Lancamento & ")"
             End If
 
             If Nr_Tela_NFe = 6 Then
@@ -305,6 +313,10 @@ Partial Public Class nfe
         Catch ex As Exception
             ' The inner Try swallows any failure from closing, so the message reported is the
             ' original error. CommitTrans is never reached on this path.
+            Try
+                Cn_Local.RollbackTrans()
+            Catch exRb As Exception
+            End Try
             Try
                 Cn_Local.Close()
                 Cn_Local = Nothing
@@ -457,6 +469,10 @@ Partial Public Class nfe
         Catch ex As Exception
             ' Same cleanup as the cancellation method: nothing is committed, and only the first
             ' error is reported.
+            Try
+                Cn_Local.RollbackTrans()
+            Catch exRb As Exception
+            End Try
             Try
                 Cn_Local.Close()
                 Cn_Local = Nothing
