@@ -43,6 +43,7 @@ Public Class ucPesquisaDepartamento
     Public Sub frmPesqDepartamento_Selecionar(params As Dictionary(Of String, String)) Handles frmPesqPadrao.SelecionarConcluido
         Me.txtCodDepartamento.Text = params("cod")
         Me.txbDescDepartamento.Text = params("desc")
+        Me.visibilityProviderProperty = Visibility.Hidden
 
         Me.Tag = txtCodDepartamento.Text
 
