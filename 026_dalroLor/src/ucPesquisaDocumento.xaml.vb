@@ -54,10 +54,10 @@ Public Class ucPesquisaDocumento
         End Try
     End Sub
     Private Sub obterDocumento()
+        Dim rsRegistro As New Recordset
         Try
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Documento."
 
-            Dim rsRegistro As New Recordset
             With rsRegistro
                 .ActiveConnection = ConexaoBd.CnBanco
                 ' A client-side cursor is needed so RecordCount gives the real row count for the
@@ -80,6 +80,8 @@ Public Class ucPesquisaDocumento
             rsRegistro.Close() : rsRegistro = Nothing
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            Fechar_Recordset(rsRegistro)
         End Try
     End Sub
 
