@@ -89,9 +89,9 @@ Public Class ucPesquisaEntidade
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClientBatch
                 ' An entity is visible when it has no branch, exactly the current branch, or a
                 ' semicolon list containing it. For example, with branch 3, "1;3" matches through
-                ' '%;3%'.
+                ' '%;3'.
                 sSQL = String.Format("SELECT CD_ENTIDADE, DS_ENTIDADE, VL_LIMITE, DS_OBS, NR_DDD, NR_TELEFONE FROM DBO.SEL_ENTIDADES WHERE (CD_ENTIDADE = {0}) " & _
-                                     " AND (DS_FILIAL_ENTIDADE IS NULL OR DS_FILIAL_ENTIDADE = '' OR DS_FILIAL_ENTIDADE = '{1}' OR DS_FILIAL_ENTIDADE LIKE '%;{2}%' OR DS_FILIAL_ENTIDADE LIKE '%{3};%')", Me.txtCodEntidade.Text, Codigo_Filial, Codigo_Filial, Codigo_Filial)
+                                     " AND (DS_FILIAL_ENTIDADE IS NULL OR DS_FILIAL_ENTIDADE = '' OR DS_FILIAL_ENTIDADE = '{1}' OR DS_FILIAL_ENTIDADE LIKE '{2};%' OR DS_FILIAL_ENTIDADE LIKE '%;{3}' OR DS_FILIAL_ENTIDADE LIKE '%;{3};%')", CInt(Me.txtCodEntidade.Text), Codigo_Filial, Codigo_Filial, Codigo_Filial)
                 Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, rs, sSQL)
 
                 sSQL = String.Empty
