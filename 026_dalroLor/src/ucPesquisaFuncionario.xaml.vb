@@ -101,11 +101,11 @@ Public Class ucPesquisaFuncionario
                 .CursorLocation = CursorLocationEnum.adUseClient
                 ' An empty or NULL branch list means every branch. Otherwise the branch must match
                 ' exactly or appear in the semicolon-separated list, e.g. "1;3" matches branch 3
-                ' through '%;3%'.
+                ' through '%;3;%' on the list wrapped in semicolons.
                 stComando = String.Format("SELECT CD_ENTIDADE, DS_ENTIDADE " &
                                           "FROM DBO.SEL_ENTIDADES " &
                                           "WHERE (CD_ENTIDADE = {0}) AND X_FUNCIONARIO = 1 AND X_ATIVO = 1 AND " &
-                                          "(DS_FILIAL_ENTIDADE IS NULL OR DS_FILIAL_ENTIDADE = '' OR DS_FILIAL_ENTIDADE = '{1}' OR DS_FILIAL_ENTIDADE LIKE '%;{2}%' OR DS_FILIAL_ENTIDADE LIKE '%{3};%')", Me.txtCodFuncionario.Text, Codigo_Filial, Codigo_Filial, Codigo_Filial)
+                                          "(DS_FILIAL_ENTIDADE IS NULL OR DS_FILIAL_ENTIDADE = '' OR DS_FILIAL_ENTIDADE = '{1}' OR ';' + DS_FILIAL_ENTIDADE + ';' LIKE '%;{2};%')", CInt(Me.txtCodFuncionario.Text), Codigo_Filial, Codigo_Filial, Codigo_Filial)
                 Procedures.Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, rst, stComando)
 
                 stComando = String.Empty
