@@ -251,7 +251,7 @@ Partial Public Class boleto
                     If Erro(i) = "DE" Then vErro = "Solicitação de pedido de entrada em cartório para protesto"
                     If Erro(i) = "SC" Then vErro = "Solicitação de sustação de protesto e manutenção ao cedente"
                     If Erro(i) = "JS" Then vErro = "Baixado por determinação judicial"
-                    If Erro(i) = "AG" Then vErro = ""
+                    If Erro(i) = "AG" Then vErro = "Solicitação número de dias para protesto"
                     If Erro(i) = "HJ" Then vErro = "Descontos por título, alteração de valor máximo de desconto"
                     If Erro(i) = "HK" Then vErro = "Descontos por título, alteração de valor mínimo de desconto"
                     If Erro(i) = "p1" Then vErro = "Solicitação de alteração do espécie do documento para 'Promissoria'"
