@@ -2,8 +2,8 @@ Partial Public Class boleto
 
 #Region "Metodos Get"
     ''' <summary>
-    ''' Returns the reason text stored at index Nr_Posicao in one of three reason tables, chosen by
-    ''' that same Nr_Posicao. Any exception is passed to Trata_Erros and the result is an empty
+    ''' Returns the reason text stored at index Nr_Motivo in one of three reason tables, chosen by
+    ''' Nr_Posicao. Any exception is passed to Trata_Erros and the result is an empty
     ''' string, so callers must treat both "" and Nothing as "no message".
     ''' </summary>
     Public Function Get_Motivo_Ocorrencia_Caixa_SIGCB(ByVal Nr_Posicao As Long,
@@ -181,10 +181,10 @@ Partial Public Class boleto
                     Vl_Motivos(13) = ""
                     Vl_Motivos(14) = ""
             End Select
-            ' Nr_Posicao is a Long used as the array index, so values below 0 or above 999 throw
-            ' IndexOutOfRangeException. That exception is handled by the Catch below and produces
-            ' "".
-            Return Vl_Motivos(Nr_Posicao)
+            ' Nr_Motivo is converted to a Long and used as the array index, so values below 0 or
+            ' above 999 throw IndexOutOfRangeException and non-numeric text throws
+            ' InvalidCastException. Both are handled by the Catch below and produce "".
+            Return Vl_Motivos(CLng(Nr_Motivo))
 
         Catch ex As Exception
             ' The log text is the exception message plus the current method name, obtained through
