@@ -1,8 +1,8 @@
 Partial Public Class boleto
     ''' <summary>
-    ''' Maps a pre-validation code to its description. Only the first two characters of Ds_Erro are
-    ''' used. The result is the matched entry's text from its third character on, or "" when nothing
-    ''' matches or an exception is caught. For example, "01" returns " Tipo inválido do produto",
+    ''' Maps a pre-validation code to its description. Ds_Erro, trimmed, is compared with the whole
+    ''' code of each entry. The result is the matched entry's text from the space after its code on,
+    ''' or "" when nothing matches or an exception is caught. For example, "01" returns " Tipo inválido do produto",
     ''' keeping the space that followed the code.
     ''' </summary>
     Public Function Get_Pre_Critica_Caixa_SIGCB(ByVal Ds_Erro As String) As String
@@ -15,7 +15,7 @@ Partial Public Class boleto
             Dim x As Long
             ' Each entry starts with its code, then a space and the description. The lookup reads
             ' only this text and never the slot number. So the order of these assignments decides
-            ' which entry wins when several share their first two characters.
+            ' which entry wins when several share the same code.
             DSCritica(1) = "01 Tipo inválido do produto"
             DSCritica(2) = "02 Nosso Número inválido/fora da faixa"
             DSCritica(3) = "03 Nosso Número não bate com o Cod. Beneficiário"
@@ -190,8 +190,8 @@ Partial Public Class boleto
             DSCritica(161) = "161 Limite de CNPJ´s rateados atingidos"
             DSCritica(162) = "162 Soma dos % invalida, deve ser 100%"
             ' From here on, the code in the text no longer equals the slot number, and three-digit
-            ' codes appear. Only their first two characters take part in the comparison, so "411"
-            ' is compared as "41" and collides with slot 41.
+            ' codes appear. The whole code takes part in the comparison, so "411" does not
+            ' collide with slot 41.
             DSCritica(163) = "411 Parcelamento Bloqueado para produto 001"
             DSCritica(164) = "509 Cod Num/Cod Barras-Num do Tit nao Compatível"
             DSCritica(165) = "510 Cod Num/Cod Barras Cod Bco invalido Compatível"
@@ -285,19 +285,16 @@ Partial Public Class boleto
 
             ' The loop never exits early. All 1000 slots are checked, and each match overwrites
             ' the previous one, so the last matching entry in array order is returned. For
-            ' example, input "10" matches slot 10 and slots 100 to 109, and slot 109 supplies the
-            ' result: "9 Bloqueado pagto parcial carteira 14 on-line".
+            ' example, input "10" matches only slot 10, since slots 100 to 109 have other codes.
             For x = 0 To (DSCritica.Length - 1)
                 ' VB string comparison treats Nothing as equal to "". An empty or Nothing Ds_Erro
                 ' therefore matches the unfilled slots, and Mid yields "" for them, so the result
-                ' is "". A one-character code never equals a two-character prefix and also yields
-                ' "".
-                If Mid(Ds_Erro, 1, 2) = Mid(DSCritica(x), 1, 2) Then
+                ' is "". A code found in no entry also yields "".
+                If Trim(Ds_Erro) = Mid(DSCritica(x), 1, InStr(DSCritica(x) & " ", " ") - 1) Then
                     ' The length given, Len of the whole entry, is longer than what remains after
-                    ' position 3. Mid just returns the rest of the string. The result therefore
-                    ' starts right after the two-character prefix, which for two-digit codes is
-                    ' the separating space.
-                    Retorno = Mid(DSCritica(x), 3, Len(DSCritica(x)))
+                    ' the code. Mid just returns the rest of the string. The result therefore
+                    ' starts right after the code, with the separating space.
+                    Retorno = Mid(DSCritica(x), InStr(DSCritica(x) & " ", " "), Len(DSCritica(x)))
                 End If
             Next
             Return Retorno
