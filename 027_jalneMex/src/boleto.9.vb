@@ -11,8 +11,8 @@ Partial Public Class boleto
             ' Nothing; VB compares Nothing equal to "", so callers see empty text.
             Dim Code() As String = New String(100) {}
 
-            ' Non-numeric codes skip the numeric Case comparisons below; they still reach the
-            ' indexing at Retorno and end in the Catch.
+            ' Non-numeric codes skip the numeric Case comparisons below; they return empty text
+            ' from SemRetorno without reaching the indexing at Retorno.
             If IsNumeric(Cod_Ocorrencia) = False Then GoTo SemRetorno
 
             ' The string code is compared against numeric Case values, so "02", "2" and "2.0" all
@@ -142,10 +142,11 @@ Partial Public Class boleto
 
 SemRetorno:
             Code(0) = ""
+            Return Code(0)
 
 Retorno:
-            ' Cod_Ocorrencia is converted to an index here; a value above 100, a negative value or
-            ' a non-numeric string throws, and the Catch returns "" after reporting the error.
+            ' Cod_Ocorrencia is converted to an index here; a value above 100 or a negative value
+            ' throws, and the Catch returns "" after reporting the error.
             Return Code(Cod_Ocorrencia)
 
         Catch ex As Exception
