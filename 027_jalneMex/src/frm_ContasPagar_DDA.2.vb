@@ -22,11 +22,13 @@ Partial Public Class frm_ContasPagar_DDA
 
         If Not IsNumeric(txt_Empresa.Text) Then Call Procedures.Provider_Erro(Variaveis.ErrorProvider, txt_Empresa, "Informe o Código da Empresa Primeiro")
         If Not IsNumeric(txt_Filial.Text) Then Call Procedures.Provider_Erro(Variaveis.ErrorProvider, txt_Filial, "Informe o Código da Filial Primeiro")
-        ' Only emptiness is checked here. The folder is not checked, and the writer below is
-        ' created before the Try, so a missing folder raises out of this method.
+        ' Only emptiness is checked here. The folder is not checked, but the writer below is
+        ' created inside the Try, so a missing folder is reported as a failure.
         If txt_Caminho_Arquivo.Text = "" Then Call Procedures.Provider_Erro(Variaveis.ErrorProvider, txt_Caminho_Arquivo, "Informe o Caminho do Arquivo de Exportação Primeiro")
         If Not IsNumeric(txt_Conta_Corrente.Text) Then Call Procedures.Provider_Erro(Variaveis.ErrorProvider, txt_Conta_Corrente, "Informe a Conta Corrente Primeiro")
         If Not IsNumeric(txt_Carteira.Text) Then Call Procedures.Provider_Erro(Variaveis.ErrorProvider, txt_Carteira, "Informe a Carteira Primeiro")
+        If Not IsDate(txt_DtInicial.Text) Then Call Procedures.Provider_Erro(Variaveis.ErrorProvider, txt_DtInicial, "Informe a Data Inicial Primeiro")
+        If Not IsDate(txt_DtFinal.Text) Then Call Procedures.Provider_Erro(Variaveis.ErrorProvider, txt_DtFinal, "Informe a Data Final Primeiro")
 
         ' The checks above do not stop at the first failure, so every empty field is flagged. This
         ' exit comes before any file is created.
@@ -57,12 +59,11 @@ Partial Public Class frm_ContasPagar_DDA
         Dim VlrPagarF As String = "0000000000000"
 
 
-        ' The dates are not among the checks above. Non-date text makes CDate throw here, outside
-        ' the Try.
+        ' The dates are among the checks above, so CDate here receives date text.
         Dim dtFinal As Date = CDate(txt_DtFinal.Text)
-        ' Day and month are joined without padding, then left-padded to 4. For example, day 5 of
-        ' month 3 gives "53" and then "0053", and day 25 of month 12 gives "2512".
-        Dim NumRemessa As String = dtFinal.Day & dtFinal.Month
+        ' Day and month are each padded to two digits and joined. For example, day 5 of
+        ' month 3 gives "0503", and day 25 of month 12 gives "2512".
+        Dim NumRemessa As String = Format(dtFinal.Day, "00") & Format(dtFinal.Month, "00")
         NumRemessa = NumRemessa.PadLeft(4, "0")
 
 
@@ -72,9 +73,7 @@ Partial Public Class frm_ContasPagar_DDA
 
         Caminho = txt_Caminho_Arquivo.Text & "\" & NomeArquivo
 
-        ' The False argument overwrites any existing file with the same name. ASCII encoding
-        ' writes each non-ASCII character, such as an accented letter in a name, as "?".
-        Dim fp As New StreamWriter(Caminho, False, System.Text.Encoding.ASCII)
+        Dim fp As StreamWriter = Nothing
 
         sSQL_Header = " Where Bco_Conta = " & txt_Conta_Corrente.Text & _
                       " And Empr_Codigo = " & txt_Empresa.Text & _
@@ -89,6 +88,10 @@ Partial Public Class frm_ContasPagar_DDA
                       "' And '" & Format(CDate(txt_DtFinal.Text), "dd/MM/yyyy") & _
                       "' And Ctap_Baixado = 'S'"
 
+        Dim rsDados As New ADODB.Recordset
+        Dim rsHeader As New Recordset
+        Dim rsInclusao As New Recordset
+
         ' On any error the partial file is closed and left on disk, and only a failure node is
         ' shown.
         Try
@@ -99,9 +102,9 @@ Partial Public Class frm_ContasPagar_DDA
             ' state always ends.
             Call Procedures.Loading_Inicia()
 
-            Dim rsDados As New ADODB.Recordset
-            Dim rsHeader As New Recordset
-            Dim rsInclusao As New Recordset
+            ' The False argument overwrites any existing file with the same name. ASCII encoding
+            ' writes each non-ASCII character, such as an accented letter in a name, as "?".
+            fp = New StreamWriter(Caminho, False, System.Text.Encoding.ASCII)
 
             ' A client-side cursor is what gives RecordCount a real count, which the If tests and
             ' the progress bar maximum rely on.
@@ -277,8 +280,6 @@ Partial Public Class frm_ContasPagar_DDA
                                 fp.Write("R$")
                                 fp.Write("00000000")
 
-                                TotalPagar = CDbl(TotalPagar) + CDbl(.Fields("Juros").Value)
-
                                 VlrPagarF = Replace(Format(CDbl(.Fields("Juros").Value), "0000000000000.00"), ",", "")
                                 fp.Write(VlrPagarF.PadLeft(15, "0"))
                                 fp.Write(Space(15))
@@ -355,8 +356,9 @@ Partial Public Class frm_ContasPagar_DDA
                             fp.Write("")
                             fp.Write("")
                             fp.Write("")
-                            ' No WriteLine comes before this, so these fields continue the same
-                            ' physical line as the lot fields written just above.
+                            fp.WriteLine()
+                            ' These fields start a new physical line after the lot fields
+                            ' written just above.
                             fp.Write("1")
                             fp.Write(NumRemessa)
                             fp.Write("0103")
@@ -538,7 +540,13 @@ Partial Public Class frm_ContasPagar_DDA
 
             Call Procedures.Loading_Fim()
 
-            fp.Close()
+            If fp IsNot Nothing Then fp.Close()
+
+        Finally
+
+            If rsDados.State = 1 Then rsDados.Close()
+            If rsHeader.State = 1 Then rsHeader.Close()
+            If rsInclusao.State = 1 Then rsInclusao.Close()
 
         End Try
 
