@@ -10,6 +10,7 @@ Partial Public Class frm_ContasPagar_DDA
         If txt_Caminho_Arquivo.Text = "" Then Call Provider_Erro(ErrorProvider, txt_Caminho_Arquivo, "O campo Origem é obrigatório.")
         If Not IsNumeric(txt_Conta_Corrente.Text) Then Call Provider_Erro(ErrorProvider, txt_Conta_Corrente, "O campo Conta Corrente é obrigatório.")
         If Not IsNumeric(txt_Carteira.Text) Then Call Provider_Erro(ErrorProvider, txt_Carteira, "O campo Carteira é obrigatório.")
+        If Not IsDate(txt_DtFinal.Text) Then Call Provider_Erro(ErrorProvider, txt_DtFinal, "O campo Data Final é obrigatório.")
         If Verifica_ErrorProvider(Me, ErrorProvider) Then
             MsgBox("Existem campos obrigatórios não preenchidos. Verifique!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
             Seta_Foco_Erro(ErrorProvider, Me)
@@ -34,11 +35,11 @@ Partial Public Class frm_ContasPagar_DDA
         Dim Conta_Formatada As String
         Dim Dia_Exportacao As Date = txt_DtFinal.Text
         Dim Codigo_Dia As String
-        Codigo_Dia = Dia_Exportacao.Day & Dia_Exportacao.Month
+        Codigo_Dia = Format(Dia_Exportacao, "ddMM")
         Codigo_Dia = Codigo_Dia.PadLeft(4, CChar("0"))
 
         Dim Nome_Arquivo As String = "DDADDA" & Codigo_Dia & "341" & _
-                                     Year(CDate(txt_DtInicial.Text)) & Month(CDate(txt_DtInicial.Text)) & ".PAG"
+                                     Year(CDate(txt_DtInicial.Text)) & Format(Month(CDate(txt_DtInicial.Text)), "00") & ".PAG"
 
         Dim Caminho As String = txt_Caminho_Arquivo.Text & "\" & Nome_Arquivo
         Dim Arquivo As New StreamWriter(Caminho, False, System.Text.Encoding.ASCII)
@@ -54,13 +55,14 @@ Partial Public Class frm_ContasPagar_DDA
         " And Tabela.Dt_Vencimento <= " & Chr(39) & Format(CDate(txt_DtFinal.Text), "MM/dd/yyyy") & Chr(39) & ") And Tabela.DDA <> 1 "
 
 
+        Dim Rst_Cp As New Recordset
+        Dim Rst_Parcelas As New Recordset
+        Dim Rst_Cp_DA As New Recordset
+
         Try
             ProgressBar.Value = 0
             Call Loading_Inicia()
 
-            Dim Rst_Cp As New Recordset
-            Dim Rst_Parcelas As New Recordset
-            Dim Rst_Cp_DA As New Recordset
 
             Rst_Cp.ActiveConnection = CnBanco
             Rst_Cp.CursorLocation = CursorLocationEnum.adUseClient
@@ -102,8 +104,8 @@ Partial Public Class frm_ContasPagar_DDA
                     Arquivo.Write(Conta_Formatada.PadLeft(12, CChar("0"))) 'Conta + Conta_Dv
                     Arquivo.Write(Space(1))
                     Arquivo.Write(Space(1))  'uso exclusivo Itau
-                    Arquivo.Write(String.Format("{0: ##############################}", Mid(CStr(.Fields("Es_Razao_Social").Value), 1, 30))) ' Nome da Empresa
-                    Arquivo.Write(String.Format("{0: ##############################}", Mid(CStr(.Fields("Ag_Banco").Value), 1, 30))) ' Nome do banco
+                    Arquivo.Write(Mid(CStr(.Fields("Es_Razao_Social").Value), 1, 30).PadRight(30)) ' Nome da Empresa
+                    Arquivo.Write(Mid(CStr(.Fields("Ag_Banco").Value), 1, 30).PadRight(30)) ' Nome do banco
                     Arquivo.Write(Space(10))  'Uso Exclusivo Itau
                     Arquivo.Write("1")
                     Arquivo.Write(Format(CDate(txt_DtInicial.Text), "ddMMyy"))
@@ -194,7 +196,7 @@ Partial Public Class frm_ContasPagar_DDA
                                         Arquivo.Write(.Fields("Ch_Key").Value) 'Identificação da Empresa
                                         Id_Lote = .Fields("Empresa").Value & .Fields("Filial").Value
                                         Arquivo.Write(Id_Lote.PadLeft(20, CChar("0"))) 'CNPJ da Filial da Empresa
-                                        Arquivo.Write(String.Format("{0: ##############################}", Mid(CStr(.Fields("Nm_Fornecedor").Value), 1, 30))) ' Nome fornecedor
+                                        Arquivo.Write(Mid(CStr(.Fields("Nm_Fornecedor").Value), 1, 30).PadRight(30)) ' Nome fornecedor
                                         CPF_CNPJ_Formatado = Trim(Mid(CStr(.Fields("FO_cnpj_cpf").Value), 1, 8))
                                         Arquivo.Write(String.Format("{0: ####################}", CPF_CNPJ_Formatado.PadLeft(20, CChar("0")))) 'CNPJ 
                                         Arquivo.Write(Format(CDate(.Fields("Dt_Vencimento").Value), "ddMMyy")) 'Vencimento
@@ -202,7 +204,7 @@ Partial Public Class frm_ContasPagar_DDA
                                         Arquivo.Write("00") ' Codigo Moeda
                                         Valor_Total = CStr(CDbl(Valor_Total) + CDbl(.Fields("Valor_Parcela").Value))
 
-                                        Valor_Parcela_Formatado = Replace(CStr(Format(CDbl(.Fields("Valor_Parcela").Value), "0.00")), ".", "", 1, , CompareMethod.Binary)
+                                        Valor_Parcela_Formatado = Replace(CDbl(.Fields("Valor_Parcela").Value).ToString("0.00", System.Globalization.CultureInfo.InvariantCulture), ".", "", 1, , CompareMethod.Binary)
                                         Arquivo.Write(Valor_Parcela_Formatado.PadLeft(15, CChar("0"))) 'Valor Documento
                                         Arquivo.Write(Space(15)) 'Valor Juros
                                         Arquivo.Write(Space(5)) 'Data desconto
@@ -234,7 +236,7 @@ Partial Public Class frm_ContasPagar_DDA
                             Arquivo.Write("99999999") ' Constante "99999999"
                             Arquivo.Write(Space(9)) 'Brancos
                             Arquivo.Write(Format(CDbl(Lote_Linha), "00000000")) ' Sequência
-                            Valor_Total = Replace(Format(CDbl(Valor_Total), "0.00"), ".", "", 1, , CompareMethod.Binary)
+                            Valor_Total = Replace(CDbl(Valor_Total).ToString("0.00", System.Globalization.CultureInfo.InvariantCulture), ".", "", 1, , CompareMethod.Binary)
                             Arquivo.Write(Valor_Total.PadLeft(15, CChar("0"))) 'Valor Total
                             Arquivo.Write("000000")
                             Arquivo.Write(Space(171)) 'Brancos
@@ -284,6 +286,10 @@ Partial Public Class frm_ContasPagar_DDA
             TreeView.SelectedNode = no
             Call Loading_Fim()
             Arquivo.Close()
+        Finally
+            If Rst_Cp.State = 1 Then Rst_Cp.Close()
+            If Rst_Parcelas.State = 1 Then Rst_Parcelas.Close()
+            If Rst_Cp_DA.State = 1 Then Rst_Cp_DA.Close()
         End Try
 
     End Sub
