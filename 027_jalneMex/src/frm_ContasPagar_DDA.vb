@@ -6,8 +6,9 @@ Partial Public Class frm_ContasPagar_DDA
         Try
 
 
-            fdb_DestinoArquivo.ShowDialog()
-            txt_Caminho_Arquivo.Text = fdb_DestinoArquivo.SelectedPath.ToString
+            If fdb_DestinoArquivo.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+                txt_Caminho_Arquivo.Text = fdb_DestinoArquivo.SelectedPath.ToString
+            End If
 
         Catch ex As Exception
             Call Trata_Erros(ex.Message & Chr(13) & Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name)
@@ -147,11 +148,15 @@ Partial Public Class frm_ContasPagar_DDA
 
         ' Only entries whose text begins with the 16-character prefix "Navega para....:" open
         ' anything; double-clicking any other entry does nothing.
-        If Mid(TreeView.Nodes(TreeView.SelectedNode.Index).Text, 1, 16) <> "Navega para....:" Then
+        If TreeView.SelectedNode Is Nothing Then
             Exit Sub
         End If
 
-        pathf = Split(TreeView.Nodes(TreeView.SelectedNode.Index).Text, "Navega para....:")
+        If Mid(TreeView.SelectedNode.Text, 1, 16) <> "Navega para....:" Then
+            Exit Sub
+        End If
+
+        pathf = Split(TreeView.SelectedNode.Text, "Navega para....:")
 
         ' The second piece of the split is the folder path that follows the prefix; Process.Start
         ' then opens it through the shell.
