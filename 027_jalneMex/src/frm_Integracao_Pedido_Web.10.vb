@@ -122,6 +122,7 @@ Partial Public Class frm_Integracao_Pedido_Web
                             End If
                         End If
                     End If
+                    .Close()
                 End With
                 'Parte 2
                 LanFis_Integracao = New ADODB.Recordset
@@ -153,6 +154,7 @@ Partial Public Class frm_Integracao_Pedido_Web
                             End If
                         End If
                     End If
+                    .Close()
                 End With
                 'Parte 3
                 LanFis_Integracao = New ADODB.Recordset
@@ -181,6 +183,7 @@ Partial Public Class frm_Integracao_Pedido_Web
                             End If
                         End If
                     End If
+                    .Close()
                 End With
                 'Parte 4
                 LanFis_Integracao = New ADODB.Recordset
@@ -209,6 +212,7 @@ Partial Public Class frm_Integracao_Pedido_Web
                             End If
                         End If
                     End If
+                    .Close()
                 End With
             End If
             Variaveis.st_Status.Text = ""
@@ -219,11 +223,11 @@ Partial Public Class frm_Integracao_Pedido_Web
     End Sub
 
     Public Function Verifica_UF_Filial_Entidade(ByVal Cd_Filial As Integer, ByVal Cd_Entidade As Integer) As Boolean
+        Dim Ds_UF As ADODB.Recordset = Nothing
         Try
             Variaveis.st_Status.Text = "Verificando as origens de Filial e Entidade"
             Application.DoEvents()
 
-            Dim Ds_UF As ADODB.Recordset
             Dim sSQL As String
             Dim Ds_UF_Filial As String
             Dim Ds_UF_Entidade As String
@@ -255,6 +259,7 @@ Partial Public Class frm_Integracao_Pedido_Web
                 Verifica_UF_Filial_Entidade = False
             End If
         Catch Ex As Exception
+            If Not Ds_UF Is Nothing AndAlso Ds_UF.State = ADODB.ObjectStateEnum.adStateOpen Then Ds_UF.Close()
             Trata_Erros(Ex.Message + ": " + System.Reflection.MethodBase.GetCurrentMethod().Name, "")
         End Try
     End Function
