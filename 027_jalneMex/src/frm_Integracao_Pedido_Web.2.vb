@@ -5,10 +5,10 @@ Partial Public Class frm_Integracao_Pedido_Web
 
     'Rotina de conexão com o banco de dados do sistema Web(Externo)
     Private Sub Conectar_PedidoWeb()
+        Dim TbRetaguarda As ADODB.Recordset = Nothing
         Try
             ''Rotina de conexão com o banco do sistema WEB
             Dim strConexao_Ass, strSQL As String
-            Dim TbRetaguarda As ADODB.Recordset
 
             strConexao_Ass = ""
 
@@ -90,6 +90,8 @@ Partial Public Class frm_Integracao_Pedido_Web
             ''Fim da conexão com o banco de dados do web
         Catch ex As Exception
             Trata_Erros(ex.Message & Tabelas_Auxiliares.Chaves(3444) & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
+        Finally
+            If TbRetaguarda IsNot Nothing AndAlso TbRetaguarda.State = 1 Then TbRetaguarda.Close()
         End Try
     End Sub
 
@@ -160,8 +162,9 @@ Partial Public Class frm_Integracao_Pedido_Web
         ' Only node texts that begin with the 16-character prefix are opened. The text after the
         ' prefix is started with its associated program; if the prefix appears again, only the
         ' part up to that second occurrence is used.
-        If Mid(TreeView.Nodes(TreeView.SelectedNode.Index).Text, 1, 16) = Tabelas_Auxiliares.Chaves(13405) Then
-            Dim Arquivo() As String = Split(TreeView.Nodes(TreeView.SelectedNode.Index).Text, Tabelas_Auxiliares.Chaves(13405))
+        If TreeView.SelectedNode Is Nothing Then Exit Sub
+        If Mid(TreeView.SelectedNode.Text, 1, 16) = Tabelas_Auxiliares.Chaves(13405) Then
+            Dim Arquivo() As String = Split(TreeView.SelectedNode.Text, Tabelas_Auxiliares.Chaves(13405))
             Dim Caminho As String = Arquivo(1)
             Process.Start(Caminho)
         Else
