@@ -83,8 +83,8 @@ Partial Public Class frm_Integracao_Pedido_Web
                         Exit Sub
                     End If
 
-                    If IsDate(txt_DtFinal.Text) = False Then
-                        txt_DtFinal.Text = txt_DtFinal.Text
+                    If IsDate(txt_DtInicial.Text) = False Then
+                        txt_DtInicial.Text = txt_DtFinal.Text
                     End If
                 Else
 
@@ -162,6 +162,7 @@ Partial Public Class frm_Integracao_Pedido_Web
                     Cons = "SELECT CD_PEDIDO_WEB, DS_HANDLE_PEDIDO_WEB FROM PEDIDO_WEB WHERE CD_PEDIDO_WEB = " & CDec(txt_Empresa.Text).ToString(System.Globalization.CultureInfo.InvariantCulture)
 
                     .Open(Cons, , CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockReadOnly)
+                    Try
                     Cons = ""
 
                     ' Zero rows means the code is unknown. Cancelling holds focus in the box until
@@ -175,7 +176,9 @@ Partial Public Class frm_Integracao_Pedido_Web
                         Provider_Erro(ErrorProvider, txt_Empresa, "")
                     End If
 
-                    .Close()
+                    Finally
+                        .Close()
+                    End Try
                     rsConsulta = Nothing
                 End With
 
