@@ -8,11 +8,11 @@ Partial Public Class frm_Integracao_Pedido_Web
     ''' one row per title. Errors go to Trata_Erros and are not rethrown.
     ''' </summary>
     Public Function Integrar_Historico_Financeiro(ByVal Cd_Cliente As Integer)
+        Dim RsOrigem As Recordset = Nothing
+        Dim RsDestino As Recordset = Nothing
         Try
 
             Dim SQL As String
-            Dim RsOrigem As Recordset
-            Dim RsDestino As Recordset
             Dim Reg_Inseridos As Integer
             Dim Reg_Atualizados As Integer
             Dim Ds_SQL As String
@@ -141,6 +141,8 @@ Partial Public Class frm_Integracao_Pedido_Web
 
             End With
 
+            Fechar_Recordset(RsOrigem)
+            Fechar_Recordset(RsDestino)
             RsOrigem = Nothing
             RsDestino = Nothing
 
@@ -149,6 +151,9 @@ Partial Public Class frm_Integracao_Pedido_Web
 
         Catch ex As Exception
             Trata_Erros(ex.Message & " - " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name)
+        Finally
+            Fechar_Recordset(RsDestino)
+            Fechar_Recordset(RsOrigem)
         End Try
 
     End Function
@@ -158,9 +163,9 @@ Partial Public Class frm_Integracao_Pedido_Web
     ''' Cod_Empresa_Pedido_Web. Only the first source row is used.
     ''' </summary>
     Public Function Integrar_Configuracoes()
+        Dim RsOrigem As Recordset = Nothing
+        Dim RsDestino As Recordset = Nothing
         Try
-            Dim RsOrigem As Recordset
-            Dim RsDestino As Recordset
             Dim DS_SQL As String
 
             RsOrigem = New Recordset
@@ -220,8 +225,17 @@ Partial Public Class frm_Integracao_Pedido_Web
 
         Catch ex As Exception
             Trata_Erros(ex.Message & " - " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name)
+        Finally
+            Fechar_Recordset(RsDestino)
+            Fechar_Recordset(RsOrigem)
         End Try
 
     End Function
+
+    Private Sub Fechar_Recordset(ByVal Rs As Recordset)
+        If Rs Is Nothing OrElse Rs.State <> 1 Then Exit Sub
+        If Rs.EditMode <> EditModeEnum.adEditNone Then Rs.CancelUpdate()
+        Rs.Close()
+    End Sub
 
 End Class
