@@ -9,16 +9,16 @@ Partial Public Class frm_Integracao_Pedido_Web
     Inherits Form
 
     Public Function Integrar_Pedido()
+        Dim Rst_Lcto As New ADODB.Recordset
+
+        Dim Rst_Loja_WEB As New ADODB.Recordset
+
+        Dim Rst_Lcto_WEB As New ADODB.Recordset
+
+        Dim Rst_Itens_WEB As New ADODB.Recordset
+
         Try
             Dim sql As String
-
-            Dim Rst_Lcto As New ADODB.Recordset
-
-            Dim Rst_Loja_WEB As New ADODB.Recordset
-
-            Dim Rst_Lcto_WEB As New ADODB.Recordset
-
-            Dim Rst_Itens_WEB As New ADODB.Recordset
 
             Dim Cod_Vendedor, Cod_Parceiro As String
 
@@ -69,7 +69,9 @@ Partial Public Class frm_Integracao_Pedido_Web
             "End_Entrega,End_Numero,End_Complemento, " &
             "End_Bairro,End_Cidade,End_Estado,End_CEP, " &
             "Forma_Pagto,Email_NF, " &
-            "Cond_Pagto,Obs_NF,Obs_Pedido,Dt_Entrega,ID_Pedido_WEB " &
+            "Cond_Pagto,Obs_NF,Obs_Pedido,Dt_Entrega,ID_Pedido_WEB, " &
+            "Max(Codigo_Cliente) As Codigo_Cliente,Max(Data_Pedido) As Data_Pedido,Max(Cod_Vendedor) As Cod_Vendedor, " &
+            "Max(Data_Processamento) As Data_Processamento,Max(Hr_Aprovacao) As Hr_Aprovacao " &
             "From Tabela_Itens_Pedido_Web " &
             "Where Status_Integracao='N' And ID_Empresa='" & Cod_Empresa_Pedido_Web & "' And " &
             "Data_Pedido>='" & Format(CDate(txt_DtInicial.Text), "MM/dd/yyyy") & "' And " &
@@ -123,10 +125,10 @@ Partial Public Class frm_Integracao_Pedido_Web
                     Application.DoEvents()
                     If Rst_Lcto.State = 1 Then Rst_Lcto.Close()
 
-                    ' An existing header whose Obs_NF contains this marker counts as already
+                    ' An existing header whose Obs_NF ends with this marker counts as already
                     ' imported. The whole order is then skipped, including the status update
                     ' below, so its web rows stay 'N'.
-                    sql = "Select * From Cad_Lancamentos Where Obs_NF Like '%.: ." & Texto_Sql(txt_Empresa.Text) & " Baseado no Pedido No: " & Texto_Sql(Rst_Itens_WEB.Fields("Numero_Pedido").Value) & "%'"
+                    sql = "Select * From Cad_Lancamentos Where Obs_NF Like '%.: ." & Texto_Sql(txt_Empresa.Text) & " Baseado no Pedido No: " & Texto_Sql(Rst_Itens_WEB.Fields("Numero_Pedido").Value) & "'"
 
                     Rst_Lcto.Open(sql, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockPessimistic)
 
@@ -164,6 +166,8 @@ Partial Public Class frm_Integracao_Pedido_Web
                                 Rst_Lcto.Fields("Obs_NF").Value = Trim(ICMS_Substituicao)
                             End If
                         End If
+
+                        Rst_Lcto.Fields("Obs_NF").Value = Trim(Rst_Lcto.Fields("Obs_NF").Value & " .: ." & txt_Empresa.Text & " Baseado no Pedido No: " & Rst_Itens_WEB.Fields("Numero_Pedido").Value)
 
                         ' The same type 3 is passed to Verifica_Regra_Impostos after the items.
                         Rst_Lcto.Fields("Tipo_Lancamento").Value = 3
@@ -433,6 +437,13 @@ Partial Public Class frm_Integracao_Pedido_Web
             ' Any error ends the whole run. Orders already marked stay marked, and the rest stay
             ' pending for the next run.
             Call Trata_Erros(ex.Message & Chr(13) & "Módulo " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name)
+
+        Finally
+
+            Fechar_Recordset(Rst_Lcto_WEB)
+            Fechar_Recordset(Rst_Loja_WEB)
+            Fechar_Recordset(Rst_Lcto)
+            Fechar_Recordset(Rst_Itens_WEB)
 
         End Try
 
