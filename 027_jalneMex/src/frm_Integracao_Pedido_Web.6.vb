@@ -45,6 +45,7 @@ Partial Public Class frm_Integracao_Pedido_Web
                     .MoveNext()
                 Loop
             End If
+            .Close()
         End With
     End Sub
     ''' <summary>
@@ -52,10 +53,10 @@ Partial Public Class frm_Integracao_Pedido_Web
     ''' progress on the form.
     ''' </summary>
     Private Sub Integrar_Carteira()
+        'variaveis do tipo objeto e recordset para consultas e acoes dentro do banco de dados
+        Dim Rss_Query As New ADODB.Recordset
+        Dim Rst_Cnx As New ADODB.Recordset
         Try
-            'variaveis do tipo objeto e recordset para consultas e acoes dentro do banco de dados
-            Dim Rss_Query As New ADODB.Recordset
-            Dim Rst_Cnx As New ADODB.Recordset
             Dim Ds_Sql As String
 
             Ds_Sql = ""
@@ -147,16 +148,19 @@ Partial Public Class frm_Integracao_Pedido_Web
             ' Any failure stops the loop at that wallet. Web rows already updated stay updated,
             ' and the message goes to Trata_Erros with the method name.
             Call Trata_Erros(ex.Message + ": " + System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
+        Finally
+            Fechar_Recordset(Rss_Query)
+            Fechar_Recordset(Rst_Cnx)
         End Try
     End Sub
     ''' <summary>
     ''' This marks each web wallet of the web company whose code is still found in Ct00600.
     ''' </summary>
     Private Sub Validar_Carteiras_Excluidas()
+        'variaveis do tipo objeto e recordset para consultas e acoes dentro do banco de dados
+        Dim Rss_Query As New ADODB.Recordset
+        Dim Rst_Cnx As New ADODB.Recordset
         Try
-            'variaveis do tipo objeto e recordset para consultas e acoes dentro do banco de dados
-            Dim Rss_Query As New ADODB.Recordset
-            Dim Rst_Cnx As New ADODB.Recordset
             Dim Ds_Sql As String
 
             Ds_Sql = ""
@@ -194,11 +198,16 @@ Partial Public Class frm_Integracao_Pedido_Web
                         Ds_Sql = ""
 
                         ' Recebe becomes 1 only when exactly one Ct00600 row has this wallet code.
-                        ' With no match or with duplicates the flag keeps its earlier value. The
-                        ' lookup does not filter by company.
+                        ' With no match the flag is reset to 0; with duplicates it keeps its
+                        ' earlier value. The lookup does not filter by company.
                         If Rss_Query.RecordCount = 1 Then
                             With Rst_Cnx
                                 .Fields("Recebe").Value = 1
+                                .Update()
+                            End With
+                        ElseIf Rss_Query.RecordCount = 0 Then
+                            With Rst_Cnx
+                                .Fields("Recebe").Value = 0
                                 .Update()
                             End With
                         End If
@@ -211,6 +220,9 @@ Partial Public Class frm_Integracao_Pedido_Web
             System.Windows.Forms.Application.DoEvents()
         Catch ex As Exception
             Call Trata_Erros(ex.Message + ": " + System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
+        Finally
+            Fechar_Recordset(Rss_Query)
+            Fechar_Recordset(Rst_Cnx)
         End Try
     End Sub
     ''' <summary>
@@ -308,10 +320,10 @@ Partial Public Class frm_Integracao_Pedido_Web
     ''' This marks each web payment method of the web company whose code is still found in Ct00500.
     ''' </summary>
     Private Sub Validar_FormaPagamento_Excluidas()
+        'variaveis do tipo objeto e recordset para consultas e acoes dentro do banco de dados
+        Dim Rss_Query As New ADODB.Recordset
+        Dim Rst_Cnx As New ADODB.Recordset
         Try
-            'variaveis do tipo objeto e recordset para consultas e acoes dentro do banco de dados
-            Dim Rss_Query As New ADODB.Recordset
-            Dim Rst_Cnx As New ADODB.Recordset
             Dim Ds_Sql As String
 
             Ds_Sql = ""
@@ -349,11 +361,16 @@ Partial Public Class frm_Integracao_Pedido_Web
                         Ds_Sql = ""
 
                         ' Recebe becomes 1 only when exactly one Ct00500 row has this payment
-                        ' code. With no match or with duplicates the flag keeps its earlier value.
-                        ' The lookup does not filter by company.
+                        ' code. With no match the flag is reset to 0; with duplicates it keeps its
+                        ' earlier value. The lookup does not filter by company.
                         If Rss_Query.RecordCount = 1 Then
                             With Rst_Cnx
                                 .Fields("Recebe").Value = 1
+                                .Update()
+                            End With
+                        ElseIf Rss_Query.RecordCount = 0 Then
+                            With Rst_Cnx
+                                .Fields("Recebe").Value = 0
                                 .Update()
                             End With
                         End If
@@ -361,8 +378,14 @@ Partial Public Class frm_Integracao_Pedido_Web
                     Rst_Cnx.MoveNext()
                 Loop
             End If
+
+            Variaveis.st_Status.Text = ""
+            System.Windows.Forms.Application.DoEvents()
         Catch ex As Exception
             Call Trata_Erros(ex.Message + ": " + System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
+        Finally
+            Fechar_Recordset(Rss_Query)
+            Fechar_Recordset(Rst_Cnx)
         End Try
     End Sub
 End Class
