@@ -13,9 +13,9 @@ Partial Public Class frm_Integracao_Pedido_Web
     ''' exception stops the run at the failing record; the handler reports it and does not resume.
     ''' </summary>
     Private Sub Integrar_Produtos()
+        Dim Rst_Leitura As Recordset = New Recordset, Rst_Comercial_Fornecedor As Recordset = New Recordset, rst_gravar As Recordset = New Recordset
         Try
 
-            Dim Rst_Leitura As Recordset = New Recordset, Rst_Comercial_Fornecedor As Recordset = New Recordset, rst_gravar As Recordset = New Recordset
             Dim ST_SQL As String = String.Empty, Cod_Produto As String = String.Empty
             Dim Produto_Inativo As Boolean = False
             Dim Nao_Compra As Boolean = False
@@ -154,6 +154,13 @@ Partial Public Class frm_Integracao_Pedido_Web
             Application.DoEvents()
         Catch EX_Erro As Exception
             Call Trata_Erros(EX_Erro.Message & vbNewLine & "Forma: " & Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name)
+        Finally
+            If Rst_Leitura.State = 1 Then Rst_Leitura.Close()
+            If Rst_Comercial_Fornecedor.State = 1 Then Rst_Comercial_Fornecedor.Close()
+            If rst_gravar IsNot Nothing AndAlso rst_gravar.State = 1 Then
+                If rst_gravar.EditMode <> EditModeEnum.adEditNone Then rst_gravar.CancelUpdate()
+                rst_gravar.Close()
+            End If
         End Try
     End Sub
 
