@@ -15,11 +15,11 @@ Partial Public Class frm_Integracao_Pedido_Web
 #Region " INTEGRAR "
 
     Private Sub Integrar_Tabela_de_Preco()
+        Dim cs_Pedido_Web = New ADODB.Recordset
+        Dim cs_Mivorio_Itens = New ADODB.Recordset
+        Dim cs_Mivorio = New ADODB.Recordset
+        Dim cs_Pedido_Web_Itens = New ADODB.Recordset
         Try
-            Dim cs_Pedido_Web = New ADODB.Recordset
-            Dim cs_Mivorio_Itens = New ADODB.Recordset
-            Dim cs_Mivorio = New ADODB.Recordset
-            Dim cs_Pedido_Web_Itens = New ADODB.Recordset
 
             Dim ds_Sql As String = String.Empty
 
@@ -198,7 +198,9 @@ Partial Public Class frm_Integracao_Pedido_Web
 
                     Loop
 
-                    cs_Pedido_Web_Itens.Close()
+                    If cs_Pedido_Web_Itens.State = 1 Then
+                        cs_Pedido_Web_Itens.Close()
+                    End If
                     cs_Pedido_Web_Itens = Nothing
 
                     cs_Mivorio_Itens.Close()
@@ -215,6 +217,11 @@ Partial Public Class frm_Integracao_Pedido_Web
 
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Method : " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name)
+        Finally
+            Fechar_Recordset(cs_Pedido_Web_Itens)
+            Fechar_Recordset(cs_Mivorio)
+            Fechar_Recordset(cs_Mivorio_Itens)
+            Fechar_Recordset(cs_Pedido_Web)
         End Try
     End Sub
 
@@ -224,11 +231,11 @@ Partial Public Class frm_Integracao_Pedido_Web
     ''' here.
     ''' </summary>
     Private Sub Validar_TabelaPreco_Excluido()
+        Dim cs_Pedido_Web = New ADODB.Recordset
+        Dim cs_Pedido_Web_Itens = New ADODB.Recordset
+        Dim cs_Mivorio = New ADODB.Recordset
+        Dim cs_Mivorio_Itens = New ADODB.Recordset
         Try
-            Dim cs_Pedido_Web = New ADODB.Recordset
-            Dim cs_Pedido_Web_Itens = New ADODB.Recordset
-            Dim cs_Mivorio = New ADODB.Recordset
-            Dim cs_Mivorio_Itens = New ADODB.Recordset
 
             Dim ds_Sql As String = String.Empty
 
@@ -368,6 +375,11 @@ Partial Public Class frm_Integracao_Pedido_Web
             End With
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Method : " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name)
+        Finally
+            Fechar_Recordset(cs_Mivorio)
+            Fechar_Recordset(cs_Mivorio_Itens)
+            Fechar_Recordset(cs_Pedido_Web)
+            Fechar_Recordset(cs_Pedido_Web_Itens)
         End Try
     End Sub
 
