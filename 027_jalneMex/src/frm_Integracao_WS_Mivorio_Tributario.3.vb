@@ -54,13 +54,13 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
     ''' progress is shown.
     ''' </summary>
     Private Sub Gerar_Arquivo_Lancamentos_Contabeis_Lancamentos_Diarios()
+        Dim RsT_Tmp As ADODB.Recordset = Nothing
         Try
 
             Dim SQL As String
             Dim Sql_Tmp As String
 
             Dim Rst As ADODB.Recordset
-            Dim RsT_Tmp As ADODB.Recordset
 
             Dim xlq_Tributario As Mivorio_Tributario
 
@@ -90,7 +90,7 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
             Sql_Tmp = Sql_Tmp & "WHERE a.Cd_Empresa = " & txt_Empresa.Text & vbCrLf
             ' CDate reads the typed text using the current culture, and Format writes it back
             ' month-first. For example, the fifth of March goes into the query as 03/05/yyyy.
-            Sql_Tmp = Sql_Tmp & "  AND a.Dt_Lancamento_Contabil BETWEEN " & Format(CDate(txt_DtInicial.Text), "mm/dd/yyyy") & " AND " & Format(CDate(txt_DtFinal.Text), "mm/dd/yyyy") & ";"
+            Sql_Tmp = Sql_Tmp & "  AND a.Dt_Lancamento_Contabil BETWEEN '" & Format(CDate(txt_DtInicial.Text), "MM/dd/yyyy") & "' AND '" & Format(CDate(txt_DtFinal.Text), "MM/dd/yyyy") & "';"
 
             RsT_Tmp = New ADODB.Recordset
             With RsT_Tmp
@@ -163,6 +163,9 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
             RsT_Tmp = Nothing
 
         Catch ex As Exception
+            If RsT_Tmp IsNot Nothing AndAlso (RsT_Tmp.State And 1) = 1 Then
+                RsT_Tmp.Close()
+            End If
             Call Trata_Erros(ex.Message & "." & Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
     End Sub
@@ -201,7 +204,7 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
 
             Sql_Tmp = vbNullString
             Sql_Tmp = Sql_Tmp & "WHERE a.Cd_Empresa = " & txt_Empresa.Text & vbCrLf
-            Sql_Tmp = Sql_Tmp & "  AND a.Dt_Lancamento_Transferencia BETWEEN " & Format(CDate(txt_DtInicial.Text), "mm/dd/yyyy") & " AND " & Format(CDate(txt_DtFinal.Text), "mm/dd/yyyy") & ";"
+            Sql_Tmp = Sql_Tmp & "  AND a.Dt_Lancamento_Transferencia BETWEEN '" & Format(CDate(txt_DtInicial.Text), "MM/dd/yyyy") & "' AND '" & Format(CDate(txt_DtFinal.Text), "MM/dd/yyyy") & "';"
 
             RsT_Tmp = New ADODB.Recordset
             With RsT_Tmp
@@ -286,7 +289,11 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
         ' any second occurrence of the marker.
         Path = Lista(1)
 
-        Call System.Diagnostics.Process.Start(Path)
+        Try
+            Call System.Diagnostics.Process.Start(Path)
+        Catch ex As Exception
+            Call Trata_Erros(ex.Message & "." & Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
+        End Try
     End Sub
 
     Private Sub btn_Sair_Click(sender As System.Object, e As System.EventArgs) Handles btn_Sair.Click
