@@ -205,8 +205,8 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
 
             ' Both dates are reformatted as dd/MM/yyyy, so an entry of 1/3/2024 becomes
             ' 01/03/2024. Between includes both end dates.
-            Consulta = Consulta & " And dt_emissao between " & Format(CDate(txt_DtInicial.Text), "dd/MM/yyyy") & _
-                                   " and " & Format(CDate(txt_DtFinal.Text), "dd/MM/yyyy")
+            Consulta = Consulta & " And dt_emissao between '" & Format(CDate(txt_DtInicial.Text), "dd/MM/yyyy") & _
+                                   "' and '" & Format(CDate(txt_DtFinal.Text), "dd/MM/yyyy") & "'"
 
             ' The series filter applies only when the series is numeric. A blank series includes
             ' every series.
@@ -269,9 +269,14 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
                     ' Repaints the title and counter before the send call blocks the screen.
                     Application.DoEvents()
 
-                    ' An exception here ends the loop. Later invoices are not sent, and
-                    ' Loading_Fim, the success message and the recordset close are all skipped.
-                    Obj.LctoFisSai_Faturamento(Rst_ID.Fields("Cd_Controle").Value, False, True)
+                    ' An exception here ends the loop. Later invoices are not sent and the
+                    ' success message is skipped; the recordset is still closed.
+                    Try
+                        Obj.LctoFisSai_Faturamento(Rst_ID.Fields("Cd_Controle").Value, False, True)
+                    Catch
+                        Rst_ID.Close()
+                        Throw
+                    End Try
 
                     ProgressBar.Value += 1
                     Nr_Registro_Atual += 1
