@@ -125,6 +125,8 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
             ' The method name is added so the error log shows which direction, outgoing or
             ' incoming, failed.
             Call Trata_Erros(ex.Message & " - " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name)
+        Finally
+            If Rst_Cabeca IsNot Nothing AndAlso Rst_Cabeca.State = ObjectStateEnum.adStateOpen Then Rst_Cabeca.Close()
         End Try
 
     End Sub
@@ -231,6 +233,8 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
 
         Catch ex As Exception
             Call Trata_Erros(ex.Message & " - " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name)
+        Finally
+            If Rst_Cabeca IsNot Nothing AndAlso Rst_Cabeca.State = ObjectStateEnum.adStateOpen Then Rst_Cabeca.Close()
         End Try
 
     End Sub
