@@ -38,8 +38,8 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
                 Exit Sub
             End If
 
-            Dim Sql As String = "where cli_for.codi_emp = " & txt_Filial.Text & " AND cli_for.codi_fil = " & txt_Empresa.Text
-            Sql = Sql & " AND lfc.DENT_FIS >= '" & Format(CDate(txt_DtInicial.Text), "mm/dd/yyyy") & "' and lfc.DENT_FIS <= '" & Format(CDate(txt_DtFinal.Text), "mm/dd/yyyy") & "'"
+            Dim Sql As String = "where cli_for.codi_emp = " & txt_Empresa.Text & " AND cli_for.codi_fil = " & txt_Filial.Text
+            Sql = Sql & " AND lfc.DENT_FIS >= '" & Format(CDate(txt_DtInicial.Text), "MM/dd/yyyy") & "' and lfc.DENT_FIS <= '" & Format(CDate(txt_DtFinal.Text), "MM/dd/yyyy") & "'"
 
             ' The document range is applied only when both bounds are numeric. If either bound is
             ' blank or non-numeric, no document filter is added at all, not even a one-sided one.
@@ -58,6 +58,7 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
                 Dim Consulta As String = "Select lfc.COD_LAN from lanc_fis_cpv lfc inner join CLI_FOR cli_for on (lfc.COD_CLI = cli_for.COD_CLI)" & Sql & " order by lfc.COD_LAN"
 
                 .Open(Consulta, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockReadOnly)
+                Try
                 Dim Inf_Adicional As String = String.Empty
                 ' When nothing matches, only the warning is shown. The progress bar and counter
                 ' keep their previous state.
@@ -84,7 +85,7 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
                         System.Windows.Forms.Application.DoEvents()
                         ' Records are sent one per call. If a call throws, the loop stops and
                         ' control goes to the Catch. Records already sent stay sent, and
-                        ' Loading_Fim is not called.
+                        ' Trata_Erros ends the loading.
                         Call QTributario.LctoFisEnt_Compras(.Fields("COD_LAN").Value, False, True)
                         ProgressBar.Value = ProgressBar.Value + 1
                         Nr_Registro_Atual = Nr_Registro_Atual + 1
@@ -96,7 +97,9 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
                 Else
                     MsgBox("Não Existe Informações para Integração.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                 End If
+                Finally
                 .Close()
+                End Try
                 Rst = Nothing
             End With
         Catch ex As Exception
@@ -149,6 +152,7 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
                 Dim Consulta As String = "select distinct Cli.cod_cli from NOM_FIS_CLI NFC inner join cli_for cli on (cli.cod_cli = nfc.cod_cli)" & Sql & " order by cli.cod_cli"
 
                 .Open(Consulta, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockReadOnly)
+                Try
                 Dim Inf_Adicional As String = String.Empty
                 If .RecordCount > 0 Then
                     Nr_Registro = .RecordCount
@@ -179,7 +183,9 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
                 Else
                     MsgBox("Não Existe Informações para Integração.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                 End If
+                Finally
                 .Close()
+                End Try
                 Rst = Nothing
             End With
         Catch ex As Exception
@@ -232,6 +238,7 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
                 Dim Consulta As String = "select distinct Cli.cod_cli from NOM_FIS_CLI NFC inner join cli_for cli on (cli.cod_cli = nfc.cod_cli)" & Sql & " order by cli.cod_cli"
 
                 .Open(Consulta, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockReadOnly)
+                Try
                 Dim Inf_Adicional As String = String.Empty
                 If .RecordCount > 0 Then
                     Nr_Registro = .RecordCount
@@ -261,7 +268,9 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
                 Else
                     MsgBox("Não Existe Informações para Integração.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                 End If
+                Finally
                 .Close()
+                End Try
                 Rst = Nothing
             End With
         Catch ex As Exception
