@@ -96,7 +96,7 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
                 rst_cn.MoveFirst()
                 Call Loading_Inicia()
 
-
+                Try
                 Do While Not rst_cn.EOF
 
                     ' The counter starts at 1, so the current row is counted as done. With 4 rows,
@@ -113,6 +113,10 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
 
                     rst_cn.MoveNext()
                 Loop
+                Catch
+                    rst_cn.Close()
+                    Throw
+                End Try
 
                 Call Loading_Fim()
 
@@ -181,7 +185,7 @@ Partial Public Class frm_Integracao_WS_Mivorio_Tributario
         Next
 
         For itens As Integer = 0 To TreeView.Nodes.Count - 1
-            If Mid(TreeView.Nodes(itens).Text, 1, 16) = "Lançamentos - LD," Then
+            If Mid(TreeView.Nodes(itens).Text, 1, 17) = "Lançamentos - LD," Then
                 TreeView.Nodes(itens).BackColor = Color.Lavender
             End If
         Next
