@@ -19,11 +19,12 @@ Public Module Funcoes
 
                 Catch ex As Exception
                     If Get_DeadLock(Ds_Natureza_Evento, Ds_Formulario, ex.Message) Then GoTo Entra_De_Novo
+                    Throw
                 End Try
             End With
 
         Catch ex As Exception
-
+            Throw
         End Try
 
     End Sub
@@ -50,9 +51,9 @@ Public Module Funcoes
                                                     Optional ByVal Ordem As String = ""
                                                    ) As String
         Dim Sql As String = ""
+        Dim TAB As ADODB.Recordset = Nothing
         Try
             If Len(Tabela) = 0 Then Return ""
-            Dim TAB As ADODB.Recordset
             Dim Retorno As String = ""
             TAB = New ADODB.Recordset
             With TAB
@@ -92,6 +93,7 @@ Public Module Funcoes
             TAB = Nothing
             Return Retorno
         Catch ex As Exception
+            If TAB IsNot Nothing AndAlso TAB.State = 1 Then TAB.Close()
             Return ""
         End Try
     End Function
