@@ -1182,14 +1182,17 @@ Partial Public Class nfe
                             Dim resConf = XDocument.Parse(ret_docZIP)
                             Dim infNFe = (From xml_infNFe In resConf.Descendants(ns + "infNFe") Select xml_infNFe).FirstOrDefault()
 
-                            Dim idNFe = infNFe.Attribute("Id").Value
+                            If infNFe IsNot Nothing Then
 
-                            CaminhosArquivos = IO.File.CreateText(My.Application.Info.DirectoryPath + "\NFe\Download\Recepcao\" + idNFe.Replace("NFe", "") + ".xml")
+                                Dim idNFe = infNFe.Attribute("Id").Value
 
-                            CaminhosArquivos.Write("<?xml version=""1.0"" encoding=""UTF-8"" ?>")
-                            CaminhosArquivos.Write(ret_docZIP)
+                                CaminhosArquivos = IO.File.CreateText(My.Application.Info.DirectoryPath + "\NFe\Download\Recepcao\" + idNFe.Replace("NFe", "") + ".xml")
 
-                            CaminhosArquivos.Close()
+                                CaminhosArquivos.Write("<?xml version=""1.0"" encoding=""UTF-8"" ?>")
+                                CaminhosArquivos.Write(ret_docZIP)
+
+                                CaminhosArquivos.Close()
+                            End If
 
                         End If
 
@@ -1254,7 +1257,7 @@ Partial Public Class nfe
                             Application.DoEvents()
 
                             CnBanco.Execute("INSERT INTO TBL_NFE_INUTILIZADAS (NR_ANO,         CD_USUARIO,             CD_USUARIOAT,       DT_ATUALIZACAO, DS_JUSTIFICATIVA,                                      DS_MODELO,        DS_SERIE,        NR_PROTOCOLO,                               NR_INICIAL,         NR_FINAL, CD_FILIAL) " &
-                                            "VALUES                       (" & Numero_SQL(ano) & ", " & Codigo_Usuario & ", " & Codigo_Usuario & ", GETDATE(), '" & Replace(frm_Nfe_Inutilizacao.txt_Justificativa.Text, "'", "''") & "', '" & Texto_SQL(mod0) & "', '" & Texto_SQL(serie) & "', '" & Texto_SQL(xmlRet.ReadElementString("nProt")) & "', " & nNFIni & ", " & nNFFin & "," & frm_Nfe_Inutilizacao.ed_Filial.Text & ")")
+                                            "VALUES                       (" & Numero_SQL(ano) & ", " & Codigo_Usuario & ", " & Codigo_Usuario & ", GETDATE(), '" & Replace(frm_Nfe_Inutilizacao.txt_Justificativa.Text, "'", "''") & "', '" & Texto_SQL(mod0) & "', '" & Texto_SQL(serie) & "', '" & Texto_SQL(xmlRet.ReadElementString("nProt")) & "', " & nNFIni & ", " & nNFFin & "," & Numero_SQL(frm_Nfe_Inutilizacao.ed_Filial.Text) & ")")
 
                             Codigo_Pesquisado = Busca_Identity("TBL_NFE_INUTILIZADAS")
 
