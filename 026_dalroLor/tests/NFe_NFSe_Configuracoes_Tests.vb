@@ -1,4 +1,5 @@
 Imports System.Globalization
+Imports System.IO
 Imports System.Reflection
 Imports System.Threading
 Imports dalroLor
@@ -96,6 +97,40 @@ Public Class NFe_NFSe_Configuracoes_Tests
             End Sub)
         Assert.Empty(Mensagens)
         Assert.Equal({300.75, 100.5, 200.25}, Totais)
+    End Sub
+
+    ''' <summary>
+    ''' A download answer whose first document is a summary (resNFe, which has no infNFe) and whose second is the
+    ''' authorized NF-e: the NF-e is still saved under NFe\Download\Recepcao by its key.
+    ''' </summary>
+    <Fact>
+    Public Sub Download_com_resumo_antes_da_nota_grava_a_nota()
+        Const Chave As String = "35261112345678000199550010000012341000012345"
+        Const Ns As String = " xmlns=""http://www.portalfiscal.inf.br/nfe"""
+        Dim Pasta As String = Path.Combine(Path.GetDirectoryName(GetType(nfe).Assembly.Location), "NFe", "Download", "Recepcao")
+        Directory.CreateDirectory(Pasta)
+        Dim Arquivo As String = Path.Combine(Pasta, Chave & ".xml")
+        If File.Exists(Arquivo) Then File.Delete(Arquivo)
+        Dim Zip = Function(Xml As String)
+                      Using Saida As New MemoryStream
+                          Using Gzip As New Compression.GZipStream(Saida, Compression.CompressionMode.Compress)
+                              Dim Bytes = Text.Encoding.UTF8.GetBytes(Xml)
+                              Gzip.Write(Bytes, 0, Bytes.Length)
+                          End Using
+                          Return Convert.ToBase64String(Saida.ToArray())
+                      End Using
+                  End Function
+        Dim Resposta As String = "<retDownloadDFeInt" & Ns & "><cStat>138</cStat><xMotivo>Documento localizado</xMotivo>" & vbLf &
+                                 "<docZip>" & Zip("<resNFe" & Ns & "><chNFe>" & Chave & "</chNFe></resNFe>") & "</docZip>" & vbLf &
+                                 "<docZip>" & Zip("<nfeProc" & Ns & "><NFe><infNFe Id=""NFe" & Chave & """/></NFe></nfeProc>") & "</docZip>" & vbLf &
+                                 "</retDownloadDFeInt>"
+        Tela_Teste.Executar(
+            Sub()
+                Tela_Teste.Principal_Sem_Login()
+                Dim Classe_NFe = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(nfe)), nfe)
+                Classe_NFe.Ler_XML_RetornoWS_2("nfeDistDFeInteresseResult", Resposta, 8)
+            End Sub)
+        Assert.True(File.Exists(Arquivo))
     End Sub
 
 End Class
