@@ -53,6 +53,7 @@ Public Class ucPesquisaFuncionario
     Public Sub frmPesqEntidades_Selecionar(params As Generic.Dictionary(Of String, String)) Handles frmPesqEntidades.SelecionarConcluido
         Me.txtCodFuncionario.Text = params("cod")
         Me.txbDescFuncionario.Text = params("desc")
+        visibilityProviderProperty = Visibility.Hidden
 
         ' Setting Tag here stops the following LostFocus from querying the chosen code again.
         Me.Tag = Me.txtCodFuncionario.Text
