@@ -83,11 +83,11 @@ Class ucPesquisaRegiao
 
     Private Sub obterRegiao()
 
+        Dim rsTemp As New ADODB.Recordset
         Try
 
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Entidade."
 
-            Dim rsTemp As New ADODB.Recordset
             Dim strSql As String
 
             With rsTemp
@@ -121,6 +121,8 @@ Class ucPesquisaRegiao
 
         Catch ex As Exception
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            Fechar_Recordset(rsTemp)
         End Try
 
     End Sub

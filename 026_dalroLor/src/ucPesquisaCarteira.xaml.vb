@@ -49,9 +49,9 @@ Public Class ucPesquisaCarteira
         End Try
     End Sub
     Private Sub obterCarteira()
+        Dim RcFornecedor As New ADODB.Recordset
         Try
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Forma de Pagamento."
-            Dim RcFornecedor As New ADODB.Recordset
             With RcFornecedor
                 .ActiveConnection = CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -79,6 +79,8 @@ Public Class ucPesquisaCarteira
             RcFornecedor = Nothing
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            Fechar_Recordset(RcFornecedor)
         End Try
     End Sub
     ''' <summary>

@@ -83,9 +83,9 @@ Public Class ucPesquisaDepartamento
         End Try
     End Sub
     Private Sub obterDepartamento()
+        Dim RcFornecedor As New ADODB.Recordset
         Try
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Departamento."
-            Dim RcFornecedor As New ADODB.Recordset
             With RcFornecedor
                 .ActiveConnection = CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -120,6 +120,8 @@ Public Class ucPesquisaDepartamento
             RcFornecedor = Nothing
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            Fechar_Recordset(RcFornecedor)
         End Try
     End Sub
     Private Sub pressF5()

@@ -78,10 +78,10 @@ Public Class ucPesquisaEntidade
     End Sub
 
     Private Sub obterEntidade()
+        Dim rs As New ADODB.Recordset
         Try
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Entidade."
 
-            Dim rs As New ADODB.Recordset
             Dim sSQL As String
 
             With rs
@@ -112,6 +112,8 @@ Public Class ucPesquisaEntidade
             rs = Nothing
         Catch ex As Exception
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
+        Finally
+            Fechar_Recordset(rs)
         End Try
     End Sub
 

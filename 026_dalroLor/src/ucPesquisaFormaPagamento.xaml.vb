@@ -50,10 +50,10 @@ Public Class ucPesquisaFormaPagamento
     End Sub
 
     Private Sub obterFormaPagamento()
+        Dim rsForma As New ADODB.Recordset
         Try
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Forma de Pagamento."
 
-            Dim rsForma As New ADODB.Recordset
             Dim sql As String
 
             With rsForma
@@ -83,6 +83,8 @@ Public Class ucPesquisaFormaPagamento
             rsForma = Nothing
         Catch Ex As Exception
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Name, Nothing)
+        Finally
+            Fechar_Recordset(rsForma)
         End Try
     End Sub
 

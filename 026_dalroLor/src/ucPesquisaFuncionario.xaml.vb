@@ -90,10 +90,10 @@ Public Class ucPesquisaFuncionario
     End Sub
 
     Private Sub obterFuncionario()
+        Dim rst As New Recordset
         Try
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Entidade."
 
-            Dim rst As New Recordset
             Dim stComando As String
 
             With rst
@@ -132,6 +132,8 @@ Public Class ucPesquisaFuncionario
             End With
         Catch ex As Exception
             Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name)
+        Finally
+            Fechar_Recordset(rst)
         End Try
     End Sub
 
