@@ -32,4 +32,25 @@ Public Class BoletoOcorrenciasTests
         Assert.Equal("", Boleto.Get_Ocorrencia_Daycoval("06"))
     End Sub
 
+    <Fact>
+    Public Sub Reason_keeps_its_description_when_its_code_is_listed_twice()
+        Dim Boleto As New boleto(New Conexao())
+
+        Assert.Equal("Nao apresentado o Aviso de Desconto de Cred.de liquidado Atrasado", Boleto.Get_Motivo_Ocorrencia_Mercantil("25"))
+        Assert.Equal("Solicitação número de dias para protesto", Boleto.Get_Motivo_Ocorrencia_Sicredi("AG", 6))
+    End Sub
+
+    <Fact>
+    Public Sub Citibank_blank_occurrence_gives_empty_reason_without_an_error()
+        Dim Boleto As New boleto(New Conexao())
+        Dim Status As String = st_Status.Text
+        st_Status.Text = ""
+        Try
+            Assert.Equal("", Boleto.Get_Motivo_Ocorrencia_Citibank("  ", "09"))
+            Assert.Equal("", st_Status.Text)
+        Finally
+            st_Status.Text = Status
+        End Try
+    End Sub
+
 End Class
