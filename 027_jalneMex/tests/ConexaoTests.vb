@@ -1,4 +1,5 @@
 Imports System.Drawing
+Imports System.Reflection
 Imports jalneMex
 
 ''' <summary>
@@ -51,6 +52,20 @@ Public Class ConexaoTests
 
         Assert.Equal(Abertas, Application.OpenForms.Count)
         Assert.Equal(3, Variaveis.Codigo_Empresa)
+    End Sub
+
+    <Fact>
+    Public Sub Double_click_on_the_empty_result_tree_of_the_DDA_screen_does_nothing()
+        Conexao_Host("frm_ContasPagar_DDA").Conectar()
+
+        Dim Tela As Form = Application.OpenForms("frm_ContasPagar_DDA")
+        Try
+            ' Nothing is selected before an export has filled the tree.
+            Dim Arvore As Control = Tela.Controls.Find("TreeView", True).Single()
+            GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Arvore, {EventArgs.Empty})
+        Finally
+            Tela?.Close()
+        End Try
     End Sub
 
 End Class
