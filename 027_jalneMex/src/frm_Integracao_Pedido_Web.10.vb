@@ -259,7 +259,7 @@ Partial Public Class frm_Integracao_Pedido_Web
                 Verifica_UF_Filial_Entidade = False
             End If
         Catch Ex As Exception
-            If Not Ds_UF Is Nothing AndAlso Ds_UF.State = ADODB.ObjectStateEnum.adStateOpen Then Ds_UF.Close()
+            Fechar_Recordset(Ds_UF)
             Trata_Erros(Ex.Message + ": " + System.Reflection.MethodBase.GetCurrentMethod().Name, "")
         End Try
     End Function

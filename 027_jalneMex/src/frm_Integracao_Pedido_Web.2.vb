@@ -91,7 +91,7 @@ Partial Public Class frm_Integracao_Pedido_Web
         Catch ex As Exception
             Trata_Erros(ex.Message & Tabelas_Auxiliares.Chaves(3444) & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         Finally
-            If TbRetaguarda IsNot Nothing AndAlso TbRetaguarda.State = 1 Then TbRetaguarda.Close()
+            Fechar_Recordset(TbRetaguarda)
         End Try
     End Sub
 

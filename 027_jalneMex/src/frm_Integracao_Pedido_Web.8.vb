@@ -155,12 +155,9 @@ Partial Public Class frm_Integracao_Pedido_Web
         Catch EX_Erro As Exception
             Call Trata_Erros(EX_Erro.Message & vbNewLine & "Forma: " & Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name)
         Finally
-            If Rst_Leitura.State = 1 Then Rst_Leitura.Close()
-            If Rst_Comercial_Fornecedor.State = 1 Then Rst_Comercial_Fornecedor.Close()
-            If rst_gravar IsNot Nothing AndAlso rst_gravar.State = 1 Then
-                If rst_gravar.EditMode <> EditModeEnum.adEditNone Then rst_gravar.CancelUpdate()
-                rst_gravar.Close()
-            End If
+            Fechar_Recordset(Rst_Leitura)
+            Fechar_Recordset(Rst_Comercial_Fornecedor)
+            Fechar_Recordset(rst_gravar)
         End Try
     End Sub
 

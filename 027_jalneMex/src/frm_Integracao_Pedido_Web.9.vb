@@ -198,9 +198,7 @@ Partial Public Class frm_Integracao_Pedido_Web
 
                     Loop
 
-                    If cs_Pedido_Web_Itens.State = 1 Then
-                        cs_Pedido_Web_Itens.Close()
-                    End If
+                    Fechar_Recordset(cs_Pedido_Web_Itens)
                     cs_Pedido_Web_Itens = Nothing
 
                     cs_Mivorio_Itens.Close()
