@@ -17,6 +17,9 @@ Partial Public Module Procedures
 
     Public Function Permissoes_Filial(ByVal Formulario As Form) As Boolean
         Dim Retorno As Boolean = False
+        Dim Rst_Usuarios As ADODB.Recordset = Nothing
+        Dim Rst_Filiais As ADODB.Recordset = Nothing
+        Dim Rst_Permissoes As ADODB.Recordset = Nothing
         Try
 
             ' Answering No leaves the database untouched.
@@ -29,9 +32,9 @@ Partial Public Module Procedures
                 ' no partial copy.
                 If Not Transacao_Iniciar(Formulario) Then Exit Function
 
-                Dim Rst_Usuarios As New ADODB.Recordset With {.ActiveConnection = ConexaoBd.CnBanco, .CursorLocation = CursorLocationEnum.adUseClient}
-                Dim Rst_Filiais As New ADODB.Recordset With {.ActiveConnection = ConexaoBd.CnBanco, .CursorLocation = CursorLocationEnum.adUseClient}
-                Dim Rst_Permissoes As New ADODB.Recordset With {.ActiveConnection = ConexaoBd.CnBanco, .CursorLocation = CursorLocationEnum.adUseClient}
+                Rst_Usuarios = New ADODB.Recordset With {.ActiveConnection = ConexaoBd.CnBanco, .CursorLocation = CursorLocationEnum.adUseClient}
+                Rst_Filiais = New ADODB.Recordset With {.ActiveConnection = ConexaoBd.CnBanco, .CursorLocation = CursorLocationEnum.adUseClient}
+                Rst_Permissoes = New ADODB.Recordset With {.ActiveConnection = ConexaoBd.CnBanco, .CursorLocation = CursorLocationEnum.adUseClient}
                 Dim Rst_Grupos As New ADODB.RecordsetClass With {.ActiveConnection = ConexaoBd.CnBanco, .CursorLocation = CursorLocationEnum.adUseClient}
 
                 Dim Cod_Usuario As String = ""
@@ -278,6 +281,12 @@ Partial Public Module Procedures
             End Try
 
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Formulario.Name, Nothing)
+
+        Finally
+
+            Fechar_Recordset(Rst_Usuarios)
+            Fechar_Recordset(Rst_Filiais)
+            Fechar_Recordset(Rst_Permissoes)
 
         End Try
 
