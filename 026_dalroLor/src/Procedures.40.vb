@@ -80,6 +80,7 @@ Partial Public Module Procedures
     End Sub
 
     Public Sub Adicionar_Menu_Extra()
+        Dim rs_Adicional As ADODB.Recordset = Nothing
         Try
             ' Visibility is set before the early exit, so turning customisation off hides the
             ' menu.
@@ -89,7 +90,7 @@ Partial Public Module Procedures
             Dim Desk As New ToolStripMenuItem
             frm_Principal.st_Status.Text = "Aguarde... Verificando Programa Adicional."
             Application.DoEvents()
-            Dim rs_Adicional As New ADODB.Recordset
+            rs_Adicional = New ADODB.Recordset
             Dim Ds_Sql As String = ""
 
             With rs_Adicional
@@ -136,6 +137,8 @@ Partial Public Module Procedures
         Catch Ex As Exception
             Trata_Erros(Ex.Message & vbNewLine & _
                        "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name)
+        Finally
+            Fechar_Recordset(rs_Adicional)
         End Try
     End Sub
 
@@ -292,6 +295,8 @@ Partial Public Module Procedures
     ''' splitting is on.
     ''' </summary>
     Public Sub Gera_Desdobramento_Automatico(ByVal Formulario As Form, ByVal CodLancamento As Integer)
+        Dim rs_Complementar As ADODB.Recordset = Nothing
+        Dim rs_Desdobramento As ADODB.Recordset = Nothing
         Try
             frm_Principal.st_Status.Text = "Aguarde... Verificando Geração das Complementares."
             Application.DoEvents()
@@ -368,13 +373,13 @@ Partial Public Module Procedures
                 End If
             End If
 
-            Dim rs_Complementar As New ADODB.Recordset
+            rs_Complementar = New ADODB.Recordset
             With rs_Complementar
                 .ActiveConnection = CnBanco
                 .CursorLocation = 3
             End With
 
-            Dim rs_Desdobramento As New ADODB.Recordset
+            rs_Desdobramento = New ADODB.Recordset
             With rs_Desdobramento
                 .ActiveConnection = CnBanco
                 .CursorLocation = 3
@@ -463,6 +468,10 @@ Partial Public Module Procedures
         Catch Ex As Exception
             Call Trata_Erros(Ex.Message & vbNewLine & _
                        "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name)
+        Finally
+            If rs_Desdobramento IsNot Nothing AndAlso rs_Desdobramento.State = 1 AndAlso rs_Desdobramento.EditMode <> ADODB.EditModeEnum.adEditNone Then rs_Desdobramento.CancelUpdate()
+            Fechar_Recordset(rs_Desdobramento)
+            Fechar_Recordset(rs_Complementar)
         End Try
     End Sub
 
