@@ -254,6 +254,7 @@ Partial Public Module Procedures
     ' Rotina que gera as complementares da nota de entrada. ( Automatico )
     '' ---------------------------------------------------------------------
     Public Sub Gera_Complementar_Entrada_Automatico(ByVal Formulario As Form, ByVal Cod_Entrada As Integer)
+        Dim Cursor As Recordset = Nothing
         Try
             ' When the nature-based service handles the entry, return before touching the status
             ' bar. No CNAE check applies here, unlike the output routine.
@@ -265,7 +266,7 @@ Partial Public Module Procedures
             System.Windows.Forms.Application.DoEvents()
             '
             Dim Sql_Complementar As String = String.Empty
-            Dim Cursor As New Recordset
+            Cursor = New Recordset
             Dim I As Integer = 1
             Cursor.ActiveConnection = ConexaoBd.CnBanco
             ' A client-side cursor is needed so RecordCount reflects the rows fetched. A
@@ -341,6 +342,7 @@ Partial Public Module Procedures
             Cursor = Nothing
         Catch ex As Exception
             ' Captura de erros ...
+            Fechar_Recordset(Cursor)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, "", Nothing)
         End Try
     End Sub
