@@ -20,6 +20,7 @@ Partial Public Module Procedures
 
         Dim Cmd = ""
         Dim X_GERAR_ITENS_FICHAS_TECNICAS As Boolean = False
+        Dim sItens As Recordset = Nothing
 
         Try
             Dim Codigo_CME As String = String.Empty
@@ -147,7 +148,7 @@ Partial Public Module Procedures
                 Cmd = ""
 
                 Dim sConsulta = New Recordset
-                Dim sItens = New Recordset
+                sItens = New Recordset
 
                 With sItens
                     .ActiveConnection = ConexaoBd.CnBanco
@@ -332,6 +333,9 @@ Partial Public Module Procedures
             ' Errors are reported and not rethrown. The function still returns the flag as set
             ' before the failure, so lines saved before the error remain.
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Form.Name, Nothing)
+        Finally
+            If sItens IsNot Nothing AndAlso sItens.State = ObjectStateEnum.adStateOpen AndAlso sItens.EditMode <> EditModeEnum.adEditNone Then sItens.CancelUpdate()
+            Fechar_Recordset(sItens)
         End Try
 
         Return X_GERAR_ITENS_FICHAS_TECNICAS
