@@ -13,6 +13,8 @@ Partial Public Module Procedures
     Public Function Gerar_Produtos_Ficha_Tecnica_Ordem_Servico(ByVal Form As Form) As Boolean
         Dim Strwhere As String = ""
         Dim Retorno As Boolean = False
+        Dim rs As ADODB.Recordset = Nothing
+        Dim rsItensFT As ADODB.Recordset = Nothing
         Try
             Dim Cod_Natureza As String = String.Empty
             Dim Cod_Ordem As String = String.Empty
@@ -96,8 +98,8 @@ Partial Public Module Procedures
                 Dim Pr_Unitario As String = "0"
                 Strwhere = ""
 
-                Dim rs As New ADODB.Recordset
-                Dim rsItensFT As New ADODB.Recordset
+                rs = New ADODB.Recordset
+                rsItensFT = New ADODB.Recordset
                 With rsItensFT
                     .ActiveConnection = ConexaoBd.CnBanco
                     .CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -250,6 +252,7 @@ Partial Public Module Procedures
 
                 rs.Close()
                 rs = Nothing
+                Fechar_Recordset(rsItensFT)
 
                 If Trim(DsMaterial) <> "" Then
                     MsgBox("ATENÇÃO!" & vbNewLine _
@@ -276,6 +279,9 @@ Partial Public Module Procedures
 
         Catch exc As Exception
             Trata_Erros(exc.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Form.Name, Nothing)
+            If rsItensFT IsNot Nothing AndAlso rsItensFT.State = 1 AndAlso rsItensFT.EditMode <> ADODB.EditModeEnum.adEditNone Then rsItensFT.CancelUpdate()
+            Fechar_Recordset(rsItensFT)
+            Fechar_Recordset(rs)
         End Try
 
         Return Retorno
