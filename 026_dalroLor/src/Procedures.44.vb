@@ -99,6 +99,8 @@ Partial Public Module Procedures
 
                 Dim Rst As New Recordset
 
+                Try
+
                 With Rst
 
                     .ActiveConnection = CnBanco
@@ -113,7 +115,7 @@ Partial Public Module Procedures
 
                     If .RecordCount > 0 Then
 
-                        Ds_Contribuicao_ICMS = .Fields("NR_IE").Value
+                        Ds_Contribuicao_ICMS = .Fields("NR_IE").Value.ToString()
 
                         Cd_Tributacao = .Fields("CD_TRIBUTACAO").Value
 
@@ -126,6 +128,12 @@ Partial Public Module Procedures
                     .Close()
 
                 End With
+
+                Finally
+
+                    Fechar_Recordset(Rst)
+
+                End Try
 
                 Rst = Nothing
 
@@ -291,7 +299,7 @@ Partial Public Module Procedures
 
             End With
 
-            Dim UF_FL As String = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod.Name, Form.Name, "DS_UF", "SEL_EMPRESAS_FILIAIS", "CD_FILIAL = " & Impostos_Produtos.Cod_Filial)
+            Dim UF_FL As String = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod.Name, Form.Name, "DS_UF", "SEL_EMPRESAS_FILIAIS", "CD_FILIAL = " & Impostos_Produtos.Cod_Filial & " AND CD_EMPRESA = " & Codigo_Empresa)
 
             If IsNumeric(Cd_Grupo) = True Then
 
@@ -441,7 +449,7 @@ Partial Public Module Procedures
 
                         End If
 
-                        Cmd = "SELECT CD_CME_DUF, CD_CME_FUF, DS_CME_DUF, DS_CME_FUF FROM DBO.SEL_EMPRESAS_FILIAIS WHERE CD_FILIAL = " & Codigo_Filial
+                        Cmd = "SELECT CD_CME_DUF, CD_CME_FUF, DS_CME_DUF, DS_CME_FUF FROM DBO.SEL_EMPRESAS_FILIAIS WHERE CD_FILIAL = " & Impostos_Produtos.Cod_Filial & " AND CD_EMPRESA = " & Codigo_Empresa
 
                         Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Form.Name, 0, Rst, Cmd)
 
