@@ -55,10 +55,11 @@ Partial Module Procedures
 
                 Abrir_RecordSet(MethodBase.GetCurrentMethod().Name, "", 0, Rst_Adiantamento, Sql)
                 Sql = String.Empty
-                If .RecordCount > 0 Then
-                    ' Only the first row's sum is read. With no rows, Vl_Saida stays 0.
-                    Vl_Saida = .Fields("VL_SAIDA").Value
-                End If
+                Do While Not .EOF
+                    ' The sums of all rows are added. With no rows, Vl_Saida stays 0.
+                    Vl_Saida = CDbl(Vl_Saida) + CDbl(.Fields("VL_SAIDA").Value)
+                    .MoveNext()
+                Loop
 
                 ' The same recordset object is reused for the second query, so it must be closed
                 ' before Abrir_RecordSet opens it again.
@@ -81,10 +82,11 @@ Partial Module Procedures
 
                 Abrir_RecordSet(MethodBase.GetCurrentMethod().Name, "", 0, Rst_Adiantamento, Sql)
                 Sql = String.Empty
-                If .RecordCount > 0 Then
+                Do While Not .EOF
                     ' With no rows, Vl_Entrada stays 0.
-                    Vl_Entrada = .Fields("VL_ENTRADA").Value
-                End If
+                    Vl_Entrada = CDbl(Vl_Entrada) + CDbl(.Fields("VL_ENTRADA").Value)
+                    .MoveNext()
+                Loop
 
                 ' For example, entries 1500 and outflows 1000.25 give 499.75. Format "Standard"
                 ' turns that into "499.75" under an en-US culture, using the current culture's
@@ -395,21 +397,22 @@ Partial Module Procedures
                 SQL = " SELECT NR_CHAVE_NFE, CD_ID FROM TBL_LANCAMENTOS_SERIE WHERE NR_CHAVE_NFE IS NULL AND CD_SERIE = " & Literal_Sql_Texto(Serie) & " AND NR_DOCUMENTO = " & Literal_Sql_Texto(Documento)
                 Abrir_RecordSet_SemNoLOCK(MethodBase.GetCurrentMethod().Name, "", 0, RstVerifica, SQL)
                 SQL = String.Empty
-                ' The UPDATE filters by series and document only, not by NR_CHAVE_NFE IS NULL. It
-                ' therefore applies to every row with that pair. A blank or whitespace StatusNFe
+                ' The UPDATE uses the same filter as the SELECT, so it applies only to the row
+                ' that still has NR_CHAVE_NFE NULL. A blank or whitespace StatusNFe
                 ' is stored as NULL.
                 If .RecordCount = 1 Then
                     ' FAZ A CONEXÃO COM O BANCO DE DADOS
                     Rst_Atualiza_Chave_NFe.ConnectionString = CnBanco.ConnectionString
                     Rst_Atualiza_Chave_NFe.Open()
                     Rst_Atualiza_Chave_NFe.BeginTrans()
-                    Rst_Atualiza_Chave_NFe.Execute("UPDATE DBO.TBL_LANCAMENTOS_SERIE SET NR_CHAVE_NFE = '" & Replace(ChaveNFe, "'", "''") & "', CD_STATUS_NFE = " & IIf(Trim(StatusNFe) = vbNullString, "NULL", Literal_Sql_Texto(StatusNFe)) & " WHERE CD_SERIE = " & Literal_Sql_Texto(Serie) & " AND NR_DOCUMENTO = " & Literal_Sql_Texto(Documento))
+                    Rst_Atualiza_Chave_NFe.Execute("UPDATE DBO.TBL_LANCAMENTOS_SERIE SET NR_CHAVE_NFE = '" & Replace(ChaveNFe, "'", "''") & "', CD_STATUS_NFE = " & IIf(Trim(StatusNFe) = vbNullString, "NULL", Literal_Sql_Texto(StatusNFe)) & " WHERE NR_CHAVE_NFE IS NULL AND CD_SERIE = " & Literal_Sql_Texto(Serie) & " AND NR_DOCUMENTO = " & Literal_Sql_Texto(Documento))
 
                     Rst_Atualiza_Chave_NFe.CommitTrans()
                     Rst_Atualiza_Chave_NFe.Close()
                     Rst_Atualiza_Chave_NFe = Nothing
                 End If
 
+                Fechar_Recordset(RstVerifica)
             End With
 
         Catch Ex As Exception
