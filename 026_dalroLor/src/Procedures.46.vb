@@ -11,15 +11,19 @@ Imports nMivorio.Utils.Extensions
 
 Partial Public Module Procedures
     ''' <summary>
-    ''' Returns True, after a critical message, only when the entry has an access key with status
-    ''' 100 or 101. Returns False when no such key is found, and also when the lookup fails, because
-    ''' the failure is handled inside ConsultarChaveAcessoLancamento and the key stays empty.
+    ''' Returns True, after a critical message, when the entry has an access key with status
+    ''' 100 or 101. Returns False when no such key is found. When the lookup fails, the error is
+    ''' reported inside ConsultarChaveAcessoLancamento and True is returned so the process stops.
     ''' </summary>
     Public Function IsDocumentoFaturadoSefaz(origemLancamento As String, codigoLancamento As String, codigoEmpresa As String, codigoFilial As String) As Boolean
         Dim numeroChaveAcesso As String = ""
         Dim statusNfeRetorno As Enums.Faturamento.EStatusNfe = 0
 
-        ConsultarChaveAcessoLancamento(origemLancamento, codigoLancamento, numeroChaveAcesso, statusNfeRetorno, codigoEmpresa, codigoFilial)
+        Try
+            ConsultarChaveAcessoLancamento(origemLancamento, codigoLancamento, numeroChaveAcesso, statusNfeRetorno, codigoEmpresa, codigoFilial)
+        Catch
+            Return True
+        End Try
 
         If String.IsNullOrWhiteSpace(Trim(numeroChaveAcesso)) Then
             Return False
@@ -41,7 +45,7 @@ Partial Public Module Procedures
     ''' <summary>
     ''' Only rows with CD_STATUS_NFE 100 or 101 are considered, and only the first returned row is
     ''' read. When nothing matches or an exception occurs, both ByRef outputs keep the caller's
-    ''' values.
+    ''' values. An exception is reported and then raised to the caller.
     ''' </summary>
     Private Sub ConsultarChaveAcessoLancamento(origemLancamento As String, codigoLancamento As String, ByRef numeroChaveAcesso As String, ByRef statusNfeRetorno As Enums.Faturamento.EStatusNfe, codigoEmpresa As String, codigoFilial As String)
         Try
@@ -75,6 +79,7 @@ Partial Public Module Procedures
             Atualizar_Menu_Status("Pronto.")
         Catch ex As Exception
             Call TratarException(ex, REFLECTION.MethodBase.GetCurrentMethod().Name, "")
+            Throw
         End Try
     End Sub
 
