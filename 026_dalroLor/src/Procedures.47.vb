@@ -45,7 +45,7 @@ Partial Module Procedures
                 STliSQL = "SELECT CD_ID, X_ATUALIZA_CUSTO_PARA_CUSTO_OPERACAO, X_ATUALIZA_TABELA_PRECO, X_CUSTO_ATUALIZA_TABELA_PRECO, X_ICMS, NR_FORMA_CALCULO, " & _
                           "DS_REGRA_MARKUP, DS_REGRA_MARKUP_MINIMO, NR_ARREDONDAMENTO_MARKUP " & _
                           "FROM DBO.TBL_EMPRESAS_FILIAIS_CONFIGURACOES_MARKUP " & _
-                          "WHERE (CD_EMPRESA = " & Codigo_Empresa & ") AND (CD_FILIAL = " & Codigo_Filial & ")"
+                          "WHERE (CD_EMPRESA = " & Codigo_Empresa & ") AND (CD_FILIAL = " & Codigo_Filial_Entrada & ")"
 
                 Abrir_RecordSet(REFLECTION.MethodBase.GetCurrentMethod().Name, "", 0, Rst_Parametros, STliSQL)
                 STliSQL = String.Empty
@@ -93,7 +93,7 @@ Partial Module Procedures
 
             End With
 
-            Select Case Forma_Calculo
+            Select Case Val(Forma_Calculo)
 
                 Case 0 'Custo Operacional
 
@@ -331,8 +331,10 @@ Partial Module Procedures
                         Valor_Regra_Calculo_Markup_Minimo = CDbl("0")
                     End If
 
-                    Valor_Regra_Calculo_Markup = Arredonda_Valor(Valor_Regra_Calculo_Markup, CInt(Casas_Arredondamento))
-                    Valor_Regra_Calculo_Markup_Minimo = Arredonda_Valor(Valor_Regra_Calculo_Markup_Minimo, CInt(Casas_Arredondamento))
+                    If .State <> 0 Then .Close()
+
+                    If IsNumeric(Casas_Arredondamento) Then Valor_Regra_Calculo_Markup = Arredonda_Valor(Valor_Regra_Calculo_Markup, CInt(Casas_Arredondamento))
+                    If IsNumeric(Casas_Arredondamento) Then Valor_Regra_Calculo_Markup_Minimo = Arredonda_Valor(Valor_Regra_Calculo_Markup_Minimo, CInt(Casas_Arredondamento))
                 End With
             Else
 
@@ -351,8 +353,8 @@ Partial Module Procedures
 
                 Valor_Regra_Calculo_Markup_Minimo = Valor_Produto / Valor_Custo_Operacao_Fracionado_Minimo
 
-                Valor_Regra_Calculo_Markup = Arredonda_Valor(Valor_Regra_Calculo_Markup, CInt(Casas_Arredondamento))
-                Valor_Regra_Calculo_Markup_Minimo = Arredonda_Valor(Valor_Regra_Calculo_Markup_Minimo, CInt(Casas_Arredondamento))
+                If IsNumeric(Casas_Arredondamento) Then Valor_Regra_Calculo_Markup = Arredonda_Valor(Valor_Regra_Calculo_Markup, CInt(Casas_Arredondamento))
+                If IsNumeric(Casas_Arredondamento) Then Valor_Regra_Calculo_Markup_Minimo = Arredonda_Valor(Valor_Regra_Calculo_Markup_Minimo, CInt(Casas_Arredondamento))
 
             End If
 
