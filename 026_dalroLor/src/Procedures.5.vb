@@ -136,7 +136,7 @@ Partial Module Procedures
                 End If
                 ' Runs whether or not a row was found, so a missing configuration gets created
                 ' there.
-                Configura_Colunas_Pesquisa_XML(Formulario_Pesquisa, False, X_Configurar_Grupo)
+                Configura_Colunas_Pesquisa_XML(Formulario, False, X_Configurar_Grupo)
             Catch ex As Exception
                 Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, "", Nothing)
             End Try
@@ -216,6 +216,7 @@ Partial Module Procedures
                 frm_Principal.st_Status.Text = "Aguarde... Buscando Configurações da Colunas."
                 System.Windows.Forms.Application.DoEvents()
                 Dim Registro As New ADODB.Recordset
+                Try
                 ' NR_COLUNAS stores the total column count over all collected grids. For example,
                 ' grids with 5 and 3 columns store 8. A change in this total makes the stored
                 ' layout be saved again.
@@ -270,7 +271,11 @@ Partial Module Procedures
                     MS2.Close()
                     MS2 = Nothing
                 End If
-                Registro = Nothing
+                Finally
+                    If Registro.State = 1 AndAlso Registro.EditMode <> 0 Then Registro.CancelUpdate()
+                    Fechar_Recordset(Registro)
+                    Registro = Nothing
+                End Try
             End If
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, "", Nothing)
