@@ -71,7 +71,7 @@ Partial Public Module Procedures
 
                 Else
 
-                    If MsgBox("PESQUISA JÁ HABILITADA POR GRUPO DE USUÁRIOS!" & vbNewLine & vbNewLine & "CONFIRMA DESABILITAR CONFIGURAÇÃO?", MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, My.Application.Info.Title) = MsgBoxResult.No Then
+                    If MsgBox("PESQUISA JÁ HABILITADA POR GRUPO DE USUÁRIOS!" & vbNewLine & vbNewLine & "CONFIRMA DESABILITAR CONFIGURAÇÃO?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, My.Application.Info.Title) = MsgBoxResult.No Then
                         If .State = 1 Then
                             .Close()
                         End If
@@ -95,11 +95,10 @@ Partial Public Module Procedures
                 .Open(Expr_RecordSet, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockPessimistic)
                 Expr_RecordSet = String.Empty
 
-                ' The list is replaced only when the group still has rows; after the last row is
-                ' deleted it keeps its previous entries.
-                If .RecordCount > 0 Then
+                ' The list is always replaced; after the last row is deleted it is left empty.
+                Variaveis.Lista_Pesquisa_Configurada_Grupo_Usuario = New List(Of Pesquisa_Configurada_Grupo_Usuario)
 
-                    Variaveis.Lista_Pesquisa_Configurada_Grupo_Usuario = New List(Of Pesquisa_Configurada_Grupo_Usuario)
+                If .RecordCount > 0 Then
 
                     Do While Not .EOF
                         ' Grupo comes from Cod_Grupo_Usuario rather than the field, which gives
