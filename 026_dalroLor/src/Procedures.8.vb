@@ -57,6 +57,8 @@ Partial Public Module Procedures
                     dgv_Pesquisa = Nothing
                     dgv_Pesquisa = Ctrl
 
+                    RemoveHandler dgv_Pesquisa.ColumnHeaderMouseClick, AddressOf dgv_Pesquisa_ColumnHeaderMouseClick
+                    RemoveHandler dgv_Pesquisa.CellFormatting, AddressOf dgv_Pesquisa_CellFormatting
                     AddHandler dgv_Pesquisa.ColumnHeaderMouseClick, AddressOf dgv_Pesquisa_ColumnHeaderMouseClick
                     AddHandler dgv_Pesquisa.CellFormatting, AddressOf dgv_Pesquisa_CellFormatting
 
