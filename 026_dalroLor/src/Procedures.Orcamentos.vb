@@ -92,11 +92,10 @@ Partial Public Module Procedures
 
                                 If AutorizouCredito = False Then
                                     ' On refused credit, the quotation stops at the
-                                    ' credit-validating status. That happens only if its code is
-                                    ' greater than the current status code, which compares status
-                                    ' codes rather than flowchart items. Otherwise the result is
-                                    ' 0, and the update below is skipped.
-                                    VL_CD_STATUS_PROXIMO = CLng(IIf(CD_STATUS_PENDENTE_FATURAMENTO > CodigoStatus, CD_STATUS_PENDENTE_FATURAMENTO, 0))
+                                    ' credit-validating status, whose flowchart item
+                                    ' BuscarCodigoPrimeiroStatusValidaCredito already takes after
+                                    ' the current flowchart item.
+                                    VL_CD_STATUS_PROXIMO = CD_STATUS_PENDENTE_FATURAMENTO
                                 End If
                             End If
 
