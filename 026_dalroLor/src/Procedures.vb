@@ -74,7 +74,7 @@ Partial Module Procedures
         Catch ex As Exception
             Throw ex
         Finally
-            Rst_Nota_NFSe.Close()
+            Fechar_Recordset(Rst_Nota_NFSe)
             Rst_Nota_NFSe = Nothing
         End Try
     End Sub
@@ -94,7 +94,7 @@ Partial Module Procedures
             Dim controleInfo As Panel = controleInterno
         Next
 
-        For Each x As Label In controle.Controls.OfType(Of Label)().Where(Function(lblItem) (lblItem.Name.Substring(0, 3)) = "lbl")
+        For Each x As Label In controle.Controls.OfType(Of Label)().Where(Function(lblItem) lblItem.Name.StartsWith("lbl", StringComparison.Ordinal))
             x.Text = ""
         Next
     End Sub
