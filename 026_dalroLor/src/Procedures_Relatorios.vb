@@ -21,9 +21,9 @@ Partial Module Procedures
     ''' replaces the session-based PDF path.
     ''' </summary>
     Public Sub Centra_Relatorio(Ds_Relatorio As String, Ds_Titulo As String, Ds_Titulo_Relatorio As String, Optional Opcoes As Opcoes_Relatorio = Nothing, Optional ReportName As String = "", Optional Cod_Lancamento As Integer = 0)
-        Dim frm_Relatorio As frm_Relatorio_Padrao
-        ' The document is created before the Try so the Finally block can always close and dispose
-        ' it, including on the early Exit Sub paths.
+        Dim frm_Relatorio As frm_Relatorio_Padrao = Nothing
+        ' The document is created before the Try so the Finally block can close and dispose it,
+        ' including on the early Exit Sub paths, unless an open preview still shows it.
         Dim CrystalReportDocument As New ReportDocument
 
         Try
@@ -258,7 +258,7 @@ Partial Module Procedures
 
             Dim Sub_Report As ReportDocument
             For Each Sub_Report In CrystalReportDocument.Subreports
-                CrystalReportDocument.SetDatabaseLogon(Conexao.UserID, Conexao.Password, Conexao.ServerName, Conexao.DatabaseName)
+                Sub_Report.SetDatabaseLogon(Conexao.UserID, Conexao.Password, Conexao.ServerName, Conexao.DatabaseName)
             Next
 
             frm_Principal.st_Status.Text = "Aguarde... Executando Relatório."
@@ -343,7 +343,7 @@ Partial Module Procedures
                     CrystalReportDocument.DataDefinition.FormulaFields.Item("DT_INICIAL").Text = "'" + frm_Principal.Dt_Inicial_Relatorios + "'"
                     CrystalReportDocument.DataDefinition.FormulaFields.Item("DT_FINAL").Text = "'" + frm_Principal.Dt_Final_Relatorios + "'"
                     CrystalReportDocument.DataDefinition.FormulaFields.Item("NR_PAGINA").Text = frm_Principal.Nr_Pagina_Relatorios
-                    CrystalReportDocument.DataDefinition.FormulaFields.Item("DS_OBSERVACOES").Text = "'" + Observacao + "'"
+                    CrystalReportDocument.DataDefinition.FormulaFields.Item("DS_OBSERVACOES").Text = "'" + Observacao.Replace("'", "''") + "'"
                 Case "frm_Rel_Financeiro_Fluxo_Caixa_Previsto"
                     CrystalReportDocument.DataDefinition.FormulaFields.Item("DT_INICIAL").Text = "'" + frm_Principal.Dt_Inicial_Relatorios + "'"
                     CrystalReportDocument.DataDefinition.FormulaFields.Item("DT_FINAL").Text = "'" + frm_Principal.Dt_Final_Relatorios + "'"
@@ -929,9 +929,8 @@ Partial Module Procedures
                                         pageMargins.leftMargin = pageMargins.leftMargin + 20
                                         CrystalReportDocument.PrintOptions.ApplyPageMargins(pageMargins)
 
-                                        ' A print exception is swallowed. ImprimiuDocumento stays
-                                        ' False, the printed flag is not written, and no message
-                                        ' is shown.
+                                        ' A print exception is shown to the user. ImprimiuDocumento
+                                        ' stays False and the printed flag is not written.
                                         Try
                                             If ImpressoraLaserInstalada Then
                                                 CrystalReportDocument.PrintToPrinter(CInt(pd.PrinterSettings.Copies), False, pd.PrinterSettings.FromPage, pd.PrinterSettings.ToPage)
@@ -948,6 +947,7 @@ Partial Module Procedures
                                                 End If
                                             End If
                                         Catch ex As Exception
+                                            MsgBox(ex.Message, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, My.Application.Info.Title)
                                         End Try
 
                                         ' The printed flag is written only after PrintToPrinter
@@ -1108,6 +1108,7 @@ Partial Module Procedures
                                             End If
                                         End If
                                     Catch ex As Exception
+                                        MsgBox(ex.Message, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, My.Application.Info.Title)
                                     End Try
 
                                     If ImprimiuDocumento = True Then
@@ -1287,7 +1288,6 @@ Partial Module Procedures
                             If verificaGeracaoBoleto(CInt(frm_Notas_Faturamento.lbl_Cod.Text)) Then
                                 frm_Principal.st_Status.Text = "Aguarde... Verificando se Envia Boleto."
                                 Application.DoEvents()
-                                Abrir_Imagem_Boleto("TBL_NOTAS_FATURAMENTO", "CD_LANCAMENTO = " + frm_Notas_Faturamento.lbl_Cod.Text, frm_Notas_Faturamento.lbl_Cod.Text)
                                 If Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, "", "X_IMPRIME_BOLETO", "TBL_FINANCEIRO_CARTEIRA", "(CD_CARTEIRA = " & Val(frm_Notas_Faturamento.txt_Carteira.Text) & ")", "", "") Then
                                     If Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, "", "X_ENVIAR_BOLETO_PDF", "TBL_ENTIDADES", "CD_ENTIDADE = " & Val(frm_Notas_Faturamento.txt_Cliente.Text), "", "") Then
                                         Abrir_Imagem_Boleto("TBL_NOTAS_FATURAMENTO", "CD_LANCAMENTO = " + frm_Notas_Faturamento.lbl_Cod.Text, frm_Notas_Faturamento.lbl_Cod.Text)
@@ -1719,10 +1719,20 @@ Partial Module Procedures
 
         Finally
             ' Close and Dispose run on every path, including both Exit Sub statements and the
-            ' Catch.
-            CrystalReportDocument.Close()
-            CrystalReportDocument.Dispose()
-            CrystalReportDocument = Nothing
+            ' Catch. While an open preview still shows the document, they run when that preview
+            ' is disposed (closed, or replaced by the next preview of the same caller).
+            If frm_Relatorio Is Nothing OrElse Not frm_Relatorio.Visible Then
+                CrystalReportDocument.Close()
+                CrystalReportDocument.Dispose()
+                CrystalReportDocument = Nothing
+                If frm_Relatorio IsNot Nothing Then frm_Relatorio.Dispose()
+            Else
+                Dim Documento_Preview As ReportDocument = CrystalReportDocument
+                AddHandler frm_Relatorio.Disposed, Sub()
+                                                       Documento_Preview.Close()
+                                                       Documento_Preview.Dispose()
+                                                   End Sub
+            End If
         End Try
 
     End Sub
