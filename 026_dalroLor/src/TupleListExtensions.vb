@@ -9,7 +9,7 @@ Friend Module TupleListExtensions
     ''' </summary>
     Public Sub Add(Of T1, T3)(list As IList(Of Tuple(Of T1, T1, T3)), item1 As T1, Optional item2 As T1 = Nothing, Optional item3 As T3 = Nothing)
         If item2 Is Nothing Then
-            Add(list, item2, item1, item3)
+            list.Add(Tuple.Create(item2, item1, item3))
             Return
         End If
         list.Add(Tuple.Create(item1, item2, item3))
