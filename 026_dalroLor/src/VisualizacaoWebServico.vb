@@ -88,7 +88,9 @@ Public Class VisualizacaoWebServico
         _formVisualizador = form
 
         ' Remove a referência do form ao ser fechado
-        AddHandler _formVisualizador.FormClosed, Sub() _formVisualizador = Nothing
+        AddHandler _formVisualizador.FormClosed, Sub()
+                                                     If _formVisualizador Is form Then _formVisualizador = Nothing
+                                                 End Sub
 
         ' Mostrar o form
         _formVisualizador.Show()
