@@ -26,7 +26,7 @@ Namespace _Importar_NFe
         Private Monofasico As nMonofasico
         Private DetExport As detExport
         Private CbsIbs As nCbsIbs
-        ''' <summary> Created once; each item with an ICMSUFDest group overwrites its values. </summary>
+        ''' <summary> Renewed for every item by Get_Produtos. </summary>
         Private IcmsUfDest As New nIcmsUfDest
         Private Arma As nArma
         Private Arma_Lista As List(Of nArma)

@@ -45,6 +45,7 @@ Namespace _Importar_NFe
                         Monofasico = New nMonofasico
                         DetExport = New detExport
                         CbsIbs = New nCbsIbs
+                        IcmsUfDest = New nIcmsUfDest
 
                         ' These objects are attached before they are filled. The ICMS, PIS,
                         ' COFINS, IPI, II, ISSQN and IBSCBS blocks assign them to the product
