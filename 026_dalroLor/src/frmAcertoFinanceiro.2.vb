@@ -284,7 +284,7 @@ Partial Public Class frmAcertoFinanceiro
         Try
             ' The SQL is chosen by operacaoAtual, so that value must be set before the grid is
             ' loaded.
-            Dim sql As String = If(operacaoAtual = TipoOperacao.Pagamento, RetornarSqlConsultaTitulosReceber(), RetornarSqlCOnsultaTitulosPagar())
+            Dim sql As String = If(operacaoAtual = TipoOperacao.Pagamento, RetornarSqlCOnsultaTitulosPagar(), RetornarSqlConsultaTitulosReceber())
             CarregarDadosGrid(sql, dgvTitulos, navTitulos)
             ' Highlighting and totals both work on the rows just loaded, so they must come after
             ' CarregarDadosGrid.
