@@ -228,8 +228,7 @@ Public Class frmAcertoFinanceiroChequesReceber
 
     ''' <summary>
     ''' Enter in this field offers to save. Validating has not fired yet because focus has not left,
-    ''' so the field is formatted and the total recomputed here first. Otherwise Gravar would store
-    ''' a stale total.
+    ''' so the field is formatted and the total recomputed here first.
     ''' </summary>
     Private Sub txtValorMulta_KeyDown(sender As Object, e As KeyEventArgs) Handles txtValorMulta.KeyDown
 
@@ -587,6 +586,12 @@ Public Class frmAcertoFinanceiroChequesReceber
                     'Exclui o cheque a receber
                     '###################################################################
                     Call Procedures.Deleta_Dados("TBL_FINANCEIRO_ACERTO_FINANCEIRO_CHEQUES", $"CD_ID = {_codigoChequeReceber}")
+
+                    '###############################
+                    'Oculta LoadIng
+                    '###############################
+                    Call Procedures.Loading_Fim(False)
+
                     '##############################################################
                     'Fecha o formulário
                     '##############################################################
@@ -703,6 +708,11 @@ Public Class frmAcertoFinanceiroChequesReceber
                 Exit Sub
             End If
 
+            '######################################
+            'Atualizo o valor do saldo total
+            '######################################
+            Me.AtualizarValorSaldoTotal()
+
             '#################################################################################
             'Mensagem na barra de status
             '#################################################################################
@@ -741,8 +751,7 @@ Public Class frmAcertoFinanceiroChequesReceber
                     '###########################################
                     .Fields("VL_JUROS_MENSAL").Value = Funcoes.ToDecimal(txtValorJuros.Text, Decimal.Zero)
                     .Fields("VL_MULTA_MENSAL").Value = Funcoes.ToDecimal(txtValorMulta.Text, Decimal.Zero)
-                    ' Saved from the displayed text, not recomputed here. It is only as current as
-                    ' the last call to AtualizarValorSaldoTotal.
+                    ' Saved from the displayed text, which AtualizarValorSaldoTotal refreshed above.
                     .Fields("VL_SALDO_TOTAL").Value = Funcoes.ToDecimal(ed_valorSaldoTotal.Text, Decimal.Zero)
 
                     '###########################################
