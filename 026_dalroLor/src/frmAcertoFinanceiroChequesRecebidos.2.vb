@@ -68,7 +68,7 @@ Partial Public Class frmAcertoFinanceiroChequesRecebidos
         Call Procedures.Centra_Pesquisa(frm_PesqPadrao, "frm_Carteira", False, False)
         If Variaveis.SelecionouRegistroPesquisa = True Then
 
-            FuncoesPraticagem.BuscaNomePesquisaSecundaria(Variaveis.Codigo_Pesquisado, "TBL_FINANCEIRO_CARTEIRA", lbl_Carteira, txt_Vendedor, "DS_CARTEIRA", "CD_CARTEIRA", "", True, False)
+            FuncoesPraticagem.BuscaNomePesquisaSecundaria(Variaveis.Codigo_Pesquisado, "TBL_FINANCEIRO_CARTEIRA", lbl_Carteira, txt_Carteira, "DS_CARTEIRA", "CD_CARTEIRA", "", True, False)
 
         End If
         ' The Tab keystroke moves focus on from the button once the search finishes, as the other
