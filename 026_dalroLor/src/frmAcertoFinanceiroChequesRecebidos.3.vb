@@ -12,6 +12,8 @@ Partial Public Class frmAcertoFinanceiroChequesRecebidos
                 Provider_Erro(frm_Principal.ErrorProvider, txt_Bacen, "Código do Bacen é Obrigatório.", ErrorIconAlignment.MiddleLeft)
             ElseIf txt_Bacen.Text = txt_DescCampo Then
                 Exit Sub
+            ElseIf Not txt_Bacen.Modified AndAlso lbl_Bacen.Text <> "" Then
+                Exit Sub
             ElseIf IsNumeric(txt_Bacen.Text) Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Bacen."
                 ' Lets the status bar repaint with the "Aguarde" text before the synchronous query
@@ -42,6 +44,7 @@ Partial Public Class frmAcertoFinanceiroChequesRecebidos
                         ' the typed NR_BANCO survives only in lbl_Bacen, together with the bank
                         ' name.
                         txt_Bacen.Text = .Fields("CD_BACEN").Value
+                        txt_Bacen.Modified = False
                         lbl_Bacen.Text = $"{ .Fields("NR_BANCO").Value} - {.Fields("DS_BANCO").Value}"
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Bacen, "", ErrorIconAlignment.MiddleLeft)
                     End If
