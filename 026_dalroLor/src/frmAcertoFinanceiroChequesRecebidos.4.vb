@@ -256,7 +256,7 @@ Partial Public Class frmAcertoFinanceiroChequesRecebidos
 
         txt_Entidade.Enabled = False
         txt_Filial.Enabled = False
-        txt_Carteira.Text = False
+        txt_Carteira.Enabled = False
         txt_DtLancamento.Enabled = False
         txtContaCorrenteBaixa.Enabled = False
         btnContaCorrenteBaixa.Enabled = False
