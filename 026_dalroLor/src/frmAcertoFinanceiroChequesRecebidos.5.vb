@@ -308,6 +308,7 @@ Partial Public Class frmAcertoFinanceiroChequesRecebidos
     ''' </summary>
     Private Function ObterDescricaoContaCorrenteTransferencia(CodigoContaCorrente As Long) As String
         Dim Consulta As String
+        Dim Prefixo As String = ""
 
         If Codigo_Usuario = Nothing Then
             Consulta = $"SELECT DS_CONTA_CORRENTE FROM DBO.SEL_FINANCEIRO_CONTA_CORRENTE WHERE (X_TRANSITORIA = 1) AND (CD_CONTA_CORRENTE = {CodigoContaCorrente}) AND (CD_FILIAL = {_codigoFilial}) AND (CD_EMPRESA = {Codigo_Empresa})"
@@ -315,6 +316,7 @@ Partial Public Class frmAcertoFinanceiroChequesRecebidos
             If _controlarContaCorrente Then
                 Consulta = $"SELECT DS_CONTA_CORRENTE FROM DBO.SEL_FINANCEIRO_CONTA_CORRENTE WHERE (X_TRANSITORIA = 1) AND (CD_CONTA_CORRENTE = {CodigoContaCorrente}) AND (CD_FILIAL = {_codigoFilial} AND CD_EMPRESA = {Codigo_Empresa} OR X_EXIBIR_TODAS_FILIAIS = 1)"
             Else
+                Prefixo = "dbo.TBL_FINANCEIRO_CONTA_CORRENTE."
                 If IsNumeric(Cod_Grupo_Usuario) Then
                     Consulta = $"SELECT dbo.TBL_FINANCEIRO_CONTA_CORRENTE.DS_CONTA_CORRENTE FROM dbo.TBL_FINANCEIRO_CONTA_CORRENTE INNER JOIN dbo.TBL_USUARIOS_GRUPO_ACESSOS_CONTA_CORRENTE ON dbo.TBL_FINANCEIRO_CONTA_CORRENTE.CD_CONTA_CORRENTE = dbo.TBL_USUARIOS_GRUPO_ACESSOS_CONTA_CORRENTE.CD_CONTA_CORRENTE WHERE (dbo.TBL_FINANCEIRO_CONTA_CORRENTE.X_TRANSITORIA = 1) AND (dbo.TBL_USUARIOS_GRUPO_ACESSOS_CONTA_CORRENTE.CD_GRUPO = {Cod_Grupo_Usuario}) AND (dbo.TBL_USUARIOS_GRUPO_ACESSOS_CONTA_CORRENTE.CD_CONTA_CORRENTE = {CodigoContaCorrente}) AND (dbo.TBL_FINANCEIRO_CONTA_CORRENTE.CD_FILIAL = {_codigoFilial}) AND (dbo.TBL_FINANCEIRO_CONTA_CORRENTE.CD_EMPRESA = {Codigo_Empresa})"
                 Else
@@ -326,7 +328,7 @@ Partial Public Class frmAcertoFinanceiroChequesRecebidos
         ' is in the user's own access list for Codigo_Empresa and Codigo_Filial, or if it is
         ' flagged X_EXIBIR_TODAS_FILIAIS. Group access above is narrowed by this same individual
         ' list.
-        Consulta += $" AND (CD_CONTA_CORRENTE IN (SELECT CD_CONTA_CORRENTE FROM DBO.TBL_USUARIOS_ACESSOS_CONTA_CORRENTE WHERE CD_CODUSUARIO = {Codigo_Usuario}) AND CD_EMPRESA = {Codigo_Empresa} AND CD_FILIAL = {Codigo_Filial} OR X_EXIBIR_TODAS_FILIAIS = 1)"
+        Consulta += $" AND ({Prefixo}CD_CONTA_CORRENTE IN (SELECT CD_CONTA_CORRENTE FROM DBO.TBL_USUARIOS_ACESSOS_CONTA_CORRENTE WHERE CD_CODUSUARIO = {Codigo_Usuario}) AND {Prefixo}CD_EMPRESA = {Codigo_Empresa} AND {Prefixo}CD_FILIAL = {Codigo_Filial} OR X_EXIBIR_TODAS_FILIAIS = 1)"
         Return retornarValorConsulta(Of String)(Consulta, "", False)
     End Function
 
