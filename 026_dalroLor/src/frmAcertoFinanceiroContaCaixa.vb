@@ -216,10 +216,9 @@ Public Class frmAcertoFinanceiroContaCaixa
                     .ActiveConnection = ConexaoBd.CnBanco
                     .CursorLocation = ADODB.CursorLocationEnum.adUseClientBatch
 
-                    ' Existence is checked by id alone, without the settlement filter Localizar
-                    ' adds. An id from another settlement passes this check and then loads
-                    ' nothing.
-                    Consulta = String.Format("SELECT CD_ID FROM DBO.TBL_FINANCEIRO_ACERTO_FINANCEIRO_CAIXA_CONTA WHERE (CD_ID = {0})", txt_Codigo.Text)
+                    ' Existence is checked by id with the same settlement filter Localizar adds,
+                    ' so an id from another settlement is reported as not found.
+                    Consulta = String.Format("SELECT CD_ID FROM DBO.TBL_FINANCEIRO_ACERTO_FINANCEIRO_CAIXA_CONTA WHERE (CD_ID = {0}) AND (CD_ACERTO_FINANCEIRO = {1})", txt_Codigo.Text, _codigoAcertoFinanceiro)
                     Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, RSLocalizar, Consulta)
 
                     Consulta = String.Empty
@@ -808,6 +807,7 @@ Public Class frmAcertoFinanceiroContaCaixa
 
                 Try
                     Call Deleta_Dados("TBL_FINANCEIRO_ACERTO_FINANCEIRO_CAIXA_CONTA", $"CD_ID = {lbl_Cod.Text}")
+                    Call Loading_Fim(False)
                 Catch ex As Exception
                     Call Trata_Erros($"{ex.Message}{vbCrLf}Natureza do Evento: {Reflection.MethodBase.GetCurrentMethod().Name}", Me.Name, Nothing)
                 End Try
@@ -844,7 +844,7 @@ Public Class frmAcertoFinanceiroContaCaixa
             SqlSelect.AppendLine("LEFT JOIN TBL_FINANCEIRO_CONTA_CORRENTE ON TBL_FINANCEIRO_CONTA_CORRENTE.CD_CONTA_CORRENTE = TBL_FINANCEIRO_ACERTO_FINANCEIRO_OPERACAO.CD_CONTA_CORRENTE")
             SqlSelect.AppendLine("LEFT JOIN TBL_CONTABIL_HISTORICO AS HISTORICO_CONTABIL ON HISTORICO_CONTABIL.CD_HISTORICO = TBL_FINANCEIRO_ACERTO_FINANCEIRO_OPERACAO.CD_HISTORICO_CONTABIL")
             SqlSelect.AppendLine("LEFT JOIN TBL_CONTABIL_TABELA_CONTABIL AS TABELA_CONTABIL ON TABELA_CONTABIL.CD_TABELA_CONTABIL = TBL_FINANCEIRO_ACERTO_FINANCEIRO_OPERACAO.CD_TABELA_CONTABIL")
-            SqlSelect.AppendLine("LEFT JOIN TBL_CONTABIL_PLANO_CONTAS as CONTA_CONTABIL ON CONTA_CONTABIL.CD_CONTA = TBL_FINANCEIRO_ACERTO_FINANCEIRO_OPERACAO.CD_CONTA_CONTABIL")
+            SqlSelect.AppendLine($"LEFT JOIN TBL_CONTABIL_PLANO_CONTAS as CONTA_CONTABIL ON CONTA_CONTABIL.CD_CONTA = TBL_FINANCEIRO_ACERTO_FINANCEIRO_OPERACAO.CD_CONTA_CONTABIL AND CONTA_CONTABIL.CD_EMPRESA = {Codigo_Empresa}")
             SqlSelect.AppendLine($"WHERE TBL_FINANCEIRO_ACERTO_FINANCEIRO_OPERACAO.CD_OPERACAO = {txtOperacao.Text}")
 
             Try
@@ -869,8 +869,8 @@ Public Class frmAcertoFinanceiroContaCaixa
                         lbl_Moeda.Text = If(IsDBNull(.Fields("DS_MOEDA").Value), "", .Fields("DS_MOEDA").Value)
 
                         If Not txtOperacao.Text = "" Then
-                            CarregarInformacaoCotacaoMoeda()
                             txt_VlCotacao.Text = ObterValorCotacaoMoeda(ToLong(txt_Moeda.Text, 0))
+                            CarregarInformacaoCotacaoMoeda()
                         End If
 
                         If IsDBNull(.Fields("CD_CONTA_CONTABIL").Value) = False Then
@@ -1408,7 +1408,7 @@ Public Class frmAcertoFinanceiroContaCaixa
 
     ''' <summary>
     ''' Returns True to keep the form open, and a disabled btn_Editar marks unsaved work. Cancel
-    ''' keeps the form open. Yes saves and stays open while any error mark remains. No closes
+    ''' keeps the form open. Yes saves and stays open unless the save succeeded. No closes
     ''' without saving.
     ''' </summary>
     Private Function ValidarFecharFormulario() As Boolean
@@ -1420,7 +1420,7 @@ Public Class frmAcertoFinanceiroContaCaixa
                 Case MsgBoxResult.Yes
                     Call Gravar()
 
-                    Return Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider)
+                    Return Not btn_Editar.Enabled
             End Select
         End If
 
