@@ -116,7 +116,7 @@ Partial Public Class frmAcertoFinanceiroOperacoes
                 If MsgBox("Salvar Registro?", vbQuestion + vbYesNo, My.Application.Info.Title) = _
                    vbYes Then
                     If ValidarDadosInformados() Then
-                        Gravar()
+                        If Not Gravar() Then Return False
                     Else
                         ' A failed validation stops here, so the form keeps the unsaved data and
                         ' its error icons.
