@@ -56,11 +56,12 @@ Partial Public Class frmAcertoFinanceiroOperacoes
             End If
         End With
 
-        Dim pesquisaPadrao As New frmPesquisaPadraoPraticagem(parametrosPesquisa, 0)
-        ' Cleared before the dialog opens so it reflects only this search.
-        Variaveis.SelecionouRegistroPesquisa = False
-        pesquisaPadrao.ShowDialog()
+        Using pesquisaPadrao As New frmPesquisaPadraoPraticagem(parametrosPesquisa, 0)
+            ' Cleared before the dialog opens so it reflects only this search.
+            Variaveis.SelecionouRegistroPesquisa = False
+            pesquisaPadrao.ShowDialog()
 
-        Return pesquisaPadrao.codigoSelecionados
+            Return pesquisaPadrao.codigoSelecionados
+        End Using
     End Function
 End Class
