@@ -76,8 +76,11 @@ Public Class frmAcertoFinanceiroPesquisaOperacaoAdiantamento
     Private Sub txtOperacaoOrigem_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtOperacaoOrigem.Validating
         'Verifica se o Campo possui Valor Inválido
         'Caso não possua, Realiza a Verificação e Localização do Nome da Operação Informada
-        If VerificarExistenciaOperacaoAcerto(txtOperacaoOrigem, lblOperacaoOrigem) = True Then _
+        If VerificarExistenciaOperacaoAcerto(txtOperacaoOrigem, lblOperacaoOrigem) = True Then
             AcertoFinanceiro.Biblioteca.VerificarOperacaoInformada(txtOperacaoOrigem, lblOperacaoOrigem, TipoMovimentacao.Nenhum, True)
+        Else
+            lblOperacaoOrigem.Text = ""
+        End If
     End Sub
 
 #End Region
@@ -145,6 +148,8 @@ Public Class frmAcertoFinanceiroPesquisaOperacaoAdiantamento
 
         If Not IsNumeric(txtOperacaoOrigem.Text) Then
             Mensagem = "Operação de origem é obrigatória"
+        ElseIf VerificarExistenciaOperacaoAcerto(txtOperacaoOrigem, lblOperacaoOrigem) = False Then
+            Mensagem = "Operação não pertence ao lote"
         ElseIf retornarValorConsulta(Of Integer)(String.Format("SELECT CD_CONTA_CORRENTE FROM TBL_FINANCEIRO_ACERTO_FINANCEIRO_OPERACAO WHERE CD_OPERACAO = {0}", txtOperacaoOrigem.Text), 0, False) = 0 Then
             Mensagem = "Operação não possui ContaCorrente"
         End If
@@ -169,7 +174,8 @@ Public Class frmAcertoFinanceiroPesquisaOperacaoAdiantamento
         If campoOperacao.Text <> "" Then
             ' Only operation codes that belong to the batch typed in frmAcertoFinanceiro.txtLote
             ' pass this check. When it fails, Validating skips the name lookup.
-            Return AcertoFinanceiro.Biblioteca.RetornarOperacoesAcertoFinanceiro(frmAcertoFinanceiro.txtLote.Text).Contains(CInt(campoOperacao.Text))
+            Dim codigo As Integer
+            Return Integer.TryParse(campoOperacao.Text, codigo) AndAlso AcertoFinanceiro.Biblioteca.RetornarOperacoesAcertoFinanceiro(frmAcertoFinanceiro.txtLote.Text).Contains(codigo)
         Else
             ' An empty code also clears the name label and returns False, so no lookup runs for a
             ' blank field.
