@@ -303,9 +303,9 @@ Public Class frmAcertoFinanceiroTitulos
 
             _valorDesconto = Funcoes.ToDouble(txtValorDesconto.Text, 0)
             ' The percentage is always derived from the value, because only VL_DESCONTO is stored.
-            ' Example: 25,00 on a saldo of 250,00 gives 10,00%. With a zero saldo this Double
-            ' division gives Infinity or NaN and does not throw.
-            _porcentagemDesconto = _valorDesconto * 100 / Funcoes.ToDouble(ed_valorSaldo.Text, 0)
+            ' Example: 25,00 on a saldo of 250,00 gives 10,00%. With a zero saldo the percentage
+            ' is zero.
+            _porcentagemDesconto = If(Funcoes.ToDouble(ed_valorSaldo.Text, 0) = 0, 0, _valorDesconto * 100 / Funcoes.ToDouble(ed_valorSaldo.Text, 0))
             txtPercentualDesconto.Text = Format(_porcentagemDesconto, "Standard")
 
         End If
@@ -554,7 +554,7 @@ Public Class frmAcertoFinanceiroTitulos
     Private Sub Gravar()
 
         ' Saving is allowed only in edit mode and after validation passes.
-        If btn_Salvar.Enabled AndAlso ValidarDadosInformados() Then
+        If btn_Salvar.Enabled AndAlso Me.Validate() AndAlso ValidarDadosInformados() Then
 
             frm_Principal.st_Status.Text = "Aguarde... Iniciando Gravação."
             Application.DoEvents()
@@ -898,9 +898,9 @@ Public Class frmAcertoFinanceiroTitulos
 
                     Gravar()
 
-                    ' After Yes, the form stays open only while the error provider still marks a
-                    ' field.
-                    Return Funcoes.Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider)
+                    ' After Yes, the form stays open while it is still in edit mode, because the
+                    ' save did not complete, or while the error provider still marks a field.
+                    Return Not btn_Editar.Enabled OrElse Funcoes.Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider)
 
             End Select
 
