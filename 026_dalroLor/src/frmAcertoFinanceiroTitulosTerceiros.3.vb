@@ -211,11 +211,11 @@ Partial Public Class frmAcertoFinanceiroTitulosTerceiros
             Me.txt_DtCompetencia.Text = Me.txt_DtCompetencia.Text.Replace("/", "")
             If Trim(Me.txt_DtCompetencia.Text) <> "" Then
                 ' Slashes are stripped first, so "03/2024" and "032024" reach the length checks
-                ' alike. Only the first two digits are tested as a month, and only against the
-                ' upper bound. A one-character entry makes Substring throw, and non-digit text
+                ' alike. Only the first two digits are tested as a month, against the range 1 to
+                ' 12. A one-character entry makes Substring throw, and non-digit text
                 ' makes the Double conversion throw. Both are caught below and reported through
                 ' Trata_Erros.
-                If CType(Me.txt_DtCompetencia.Text.Substring(0, 2), Double) > 12 Then
+                If CType(Me.txt_DtCompetencia.Text.Substring(0, 2), Double) > 12 OrElse CType(Me.txt_DtCompetencia.Text.Substring(0, 2), Double) < 1 Then
                     Provider_Erro(frm_Principal.ErrorProvider, txt_DtCompetencia, "Mês inválido", ErrorIconAlignment.MiddleLeft)
                 ElseIf txt_DtCompetencia.Text.Length = 4 Then
                     ' A four-digit entry is read as MMYY and the century is always taken as 20.
