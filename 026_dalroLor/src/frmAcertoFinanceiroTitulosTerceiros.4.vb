@@ -384,6 +384,7 @@ Partial Public Class frmAcertoFinanceiroTitulosTerceiros
 
                     End With
                 Catch ex As Exception
+                    sql.Length = 0
                     Trata_Erros($"{ex.Message}{vbNewLine}Natureza do Evento: {Reflection.MethodBase.GetCurrentMethod.Name}", Me.Name, Nothing)
                 Finally
                     If Rst_Empresa_Estrangeira.State = 1 Then Rst_Empresa_Estrangeira.Close()
