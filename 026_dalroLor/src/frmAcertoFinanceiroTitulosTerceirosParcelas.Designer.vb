@@ -481,7 +481,7 @@ Partial Class frmAcertoFinanceiroTitulosTerceirosParcelas
         '
         Me.txtDataVencimento.Font = New System.Drawing.Font("Tahoma", 8.25!)
         Me.txtDataVencimento.Location = New System.Drawing.Point(144, 105)
-        Me.txtDataVencimento.MaxLength = 9
+        Me.txtDataVencimento.MaxLength = 10
         Me.txtDataVencimento.Name = "txtDataVencimento"
         Me.txtDataVencimento.Size = New System.Drawing.Size(85, 21)
         Me.txtDataVencimento.TabIndex = 355
