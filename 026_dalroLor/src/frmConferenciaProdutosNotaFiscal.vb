@@ -269,7 +269,7 @@ Public Class frmConferenciaProdutosNotaFiscal
     End Sub
 
     Private Sub dgvProdutos_SelectionChanged(sender As Object, e As EventArgs) Handles dgvProdutos.SelectionChanged
-        If dgvProdutos.CurrentRow.Selected Then
+        If dgvProdutos.CurrentRow IsNot Nothing AndAlso dgvProdutos.CurrentRow.Selected Then
             BindingNavigatorPositionItem.Text = dgvProdutos.CurrentRow.Index + 1
         End If
     End Sub
@@ -333,7 +333,7 @@ Public Class frmConferenciaProdutosNotaFiscal
                 End If
             End If
         Catch ex As Exception
-
+            lbl_Produto.Text = String.Empty
         End Try
     End Sub
 
@@ -611,9 +611,14 @@ Public Class frmConferenciaProdutosNotaFiscal
                     Function(task)
                         Nav_bar.Enabled = True
                         dgvProdutosAdicionar.Enabled = True
-                        MessageBox.Show($"Conferência gravada com sucesso.", "Confirmação", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                        Call Procedures.Loading_Fim(False)
-                        Me.Close()
+                        If task.IsFaulted Then
+                            Procedures.Trata_Erros(task.Exception.GetBaseException().Message & vbNewLine & "Natureza do Evento: " & NameOf(GavarConferencia),
+                                                   Me.Name, Nothing)
+                        Else
+                            MessageBox.Show($"Conferência gravada com sucesso.", "Confirmação", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            Call Procedures.Loading_Fim(False)
+                            Me.Close()
+                        End If
                     End Function, scheduler)
 
         Catch ex As Exception
