@@ -25,7 +25,7 @@ Public Class frmConsultaSerasa
     End Sub
 
     Private Sub btnCancelar_Click(sender As Object, e As EventArgs) Handles btnCancelar.Click
-        Dispose()
+        Me.Close()
     End Sub
 
     Private Sub txtDtNascimento_GotFocus(sender As Object, e As EventArgs) Handles txtDtNascimento.GotFocus
@@ -163,10 +163,10 @@ Public Class frmConsultaSerasa
                     txtCPFCNPJ.Text = Mid(txtCPFCNPJ.Text, 1, 3) & "." & Mid(txtCPFCNPJ.Text, 4, 3) & "." &
                                            Mid(txtCPFCNPJ.Text, 7, 3) & "-" & Mid(txtCPFCNPJ.Text, 10, 2)
 
-                    ' When the user confirms going to the existing record, the form is disposed
+                    ' When the user confirms going to the existing record, the form is closed
                     ' instead of continuing to a paid lookup.
                     If Verifica_CNPJ_CPF_Duplicado() Then
-                        Dispose()
+                        BeginInvoke(New MethodInvoker(AddressOf Close))
                     End If
 
                     Call Provider_Erro(frm_Principal.ErrorProvider, txtCPFCNPJ, "", ErrorIconAlignment.MiddleLeft)
@@ -184,7 +184,7 @@ Public Class frmConsultaSerasa
                                            Mid(txtCPFCNPJ.Text, 6, 3) & "/" & Mid(txtCPFCNPJ.Text, 9, 4) & "-" & Mid(txtCPFCNPJ.Text, 13, 2)
 
                     If Verifica_CNPJ_CPF_Duplicado() Then
-                        Dispose()
+                        BeginInvoke(New MethodInvoker(AddressOf Close))
                     End If
 
                     Call Provider_Erro(frm_Principal.ErrorProvider, txtCPFCNPJ, "", ErrorIconAlignment.MiddleLeft)
