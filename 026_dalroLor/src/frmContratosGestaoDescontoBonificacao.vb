@@ -36,6 +36,8 @@ Public Class frmContratosGestaoDescontoBonificacao
                 _tbPermissoes.Close()
             End If
             _tbPermissoes = Nothing
+            Call Fechar_Recordset(_tbItensDescontoBonificacao)
+            _tbItensDescontoBonificacao = Nothing
 
             Call Libera_Form(Me)
         Catch ex As Exception
@@ -316,6 +318,9 @@ Public Class frmContratosGestaoDescontoBonificacao
                 ElseIf Not String.IsNullOrWhiteSpace(Trim(Me.txtDataFinal.Text)) Then
                     If CDate(Me.txtDataInicial.Text) > CDate(Me.txtDataFinal.Text) Then
                         Call Provider_Erro(frm_Principal.ErrorProvider, Me.txtDataInicial, "A Data Inicial precisa ser menor que a final.", ErrorIconAlignment.MiddleLeft)
+                    Else
+                        Call Provider_Erro(frm_Principal.ErrorProvider, Me.txtDataInicial, "", ErrorIconAlignment.MiddleLeft)
+                        Call Provider_Erro(frm_Principal.ErrorProvider, Me.txtDataFinal, "", ErrorIconAlignment.MiddleLeft)
                     End If
                 End If
             End If
@@ -479,7 +484,7 @@ Public Class frmContratosGestaoDescontoBonificacao
 
             ' This selects by contract only, so every row of the contract in this table takes part
             ' in the renumbering.
-            strSql.Append($"SELECT * FROM {_nomeTabelaPesquisa} WHERE (CD_CONTRATO = {CLng(Me.ed_Contrato.Text)})")
+            strSql.Append($"SELECT * FROM {_nomeTabelaPesquisa} WHERE (CD_CONTRATO = {CLng(Me.ed_Contrato.Text)}) ORDER BY CD_ITEM")
             Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, tbDescontoBonificacao, strSql.ToString)
             strSql.Clear()
 
@@ -700,9 +705,9 @@ Public Class frmContratosGestaoDescontoBonificacao
 
                 Call Loading_Inicia(False)
                 Deleta_Dados(_nomeTabelaPesquisa, $"(CD_CONTRATO = {CLng(Me.ed_Contrato.Text)}) AND (CD_ITEM = {CLng(Me.ed_Item.Text)})")
-                ' Moves the remembered grid row up one so that CarregaGridItens reselects a
+                ' Remembers the grid row above the current one so that CarregaGridItens reselects a
                 ' neighbour of the deleted row.
-                _linhaAtual = _linhaAtual - 1
+                _linhaAtual = If(Me.dgv_Detalhamento.CurrentRow Is Nothing, 0, Me.dgv_Detalhamento.CurrentRow.Index) - 1
                 Call AtualizaItem()
             Else
                 If MsgBox("Cancelar Cadastro?", vbQuestion + vbYesNo + vbDefaultButton2, My.Application.Info.Title) = vbNo Then
