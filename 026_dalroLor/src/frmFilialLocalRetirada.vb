@@ -235,7 +235,7 @@ Public Class frmFilialLocalRetirada
                 Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, txtCidadeRetirada, "Código da Cidade é Obrigatório.", ErrorIconAlignment.MiddleLeft)
             End If
             If Trim(txtCEPRetirada.Text) = "" Then
-                Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, txtCidadeRetirada, "Número CEP é Obrigatório.", ErrorIconAlignment.MiddleLeft)
+                Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, txtCEPRetirada, "Número CEP é Obrigatório.", ErrorIconAlignment.MiddleLeft)
             End If
 
             'Verifica se existe algum Campo Inválido
@@ -259,21 +259,26 @@ Public Class frmFilialLocalRetirada
 
             If IsNothing(localRetirada) Then
                 localRetirada = New Mivorio.Empresarial.BD.Tabelas.Filiais.LocalRetirada
+                localRetirada.CodigoUsuario = Variaveis.Codigo_Usuario
+                localRetirada.DataCadastro = Funcoes.Busca_DataHora_Servidor(4)
             End If
 
-            localRetirada.CodigoUsuario = Variaveis.Codigo_Usuario
             localRetirada.CodigoItem = CInt(ed_Item.Text)
             localRetirada.CodigoUsuarioAtualizou = Variaveis.Codigo_Usuario
             localRetirada.CodigoFilial = CInt(ed_Filial.Text)
 
-            ' Optional fields are assigned only when filled. When an existing record is updated, a
-            ' field the user emptied keeps the value already stored on the entity.
+            ' Number, complement and street are cleared when emptied. The other optional fields
+            ' are assigned only when filled, so on an update an emptied one keeps the stored value.
             If IsNumeric(txtNumeroRetirada.Text) Then
                 localRetirada.NumeroRetirada = CInt(txtNumeroRetirada.Text)
+            Else
+                localRetirada.NumeroRetirada = Nothing
             End If
 
             If Trim(txtComplementoRetirada.Text) <> "" Then
                 localRetirada.ComplementoRetirada = txtComplementoRetirada.Text
+            Else
+                localRetirada.ComplementoRetirada = Nothing
             End If
 
             If IsNumeric(txtCidadeRetirada.Text) Then
@@ -282,6 +287,8 @@ Public Class frmFilialLocalRetirada
 
             If Trim(txtEnderecoRetirada.Text) <> "" Then
                 localRetirada.EnderecoRetirada = txtEnderecoRetirada.Text
+            Else
+                localRetirada.EnderecoRetirada = Nothing
             End If
 
             If Trim(txtInscricaoEstadual.Text) <> "" Then
@@ -306,9 +313,8 @@ Public Class frmFilialLocalRetirada
                 localRetirada.CpfCnpj = txtNrCNPJ.Text
             End If
 
-            ' Both stamps take the server time on every save, updates included.
+            ' The update stamp takes the server time on every save, updates included.
             localRetirada.DataAtualizacao = Funcoes.Busca_DataHora_Servidor(4)
-            localRetirada.DataCadastro = Funcoes.Busca_DataHora_Servidor(4)
             ' Index 0 is "Não" and any other index counts as default. SelectedIndex -1, with
             ' nothing selected, also gives True.
             localRetirada.LocalRetiradaPadrao = cmbLocalPadrao.SelectedIndex <> 0
@@ -376,8 +382,8 @@ Public Class frmFilialLocalRetirada
 
             st_Status.Text = "Aguarde... Atualizando Relacionamentos."
             System.Windows.Forms.Application.DoEvents()
-            lbl_Usuario.Text = Variaveis.Codigo_Usuario
-            lbl_UsuarioAt.Text = Variaveis.Codigo_Usuario
+            lbl_Usuario.Text = localRetirada.CodigoUsuario
+            lbl_UsuarioAt.Text = localRetirada.CodigoUsuarioAtualizou
             ' Needs the Cidade navigation of the entity to be loaded. If it is Nothing, this line
             ' throws into the Catch.
             lblCidadeRetirada.Text = $"{localRetirada.Cidade.Nome}/{localRetirada.Cidade.Uf}"
@@ -627,6 +633,7 @@ Public Class frmFilialLocalRetirada
             ' Opened from another screen with a chosen item, the form loads that record directly,
             ' and Localizar also fills the header and the grid.
             If Variaveis.frm_Nome = "CHAMOU_CADASTRO" AndAlso Variaveis.Codigo_Pesquisado > 0 Then
+                Call AlinhaHeader()
                 Call Me.Localizar()
             Else
                 'configura Grid do detalhamento
