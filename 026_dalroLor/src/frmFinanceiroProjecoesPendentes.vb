@@ -245,9 +245,8 @@ Public Class frmFinanceiroProjecoesPendentes
 
             _bsVencidos.DataSource = ds
             _bsVencidos.DataMember = tabela
-            ' The navigator follows whichever grid was loaded last, so after a normal load it
-            ' counts and moves through the installments rather than the entries.
-            bar_Menu.BindingSource = _bsVencidos
+            ' The navigator follows only the entries grid, not the installments.
+            If grid Is dgvProjecoes Then bar_Menu.BindingSource = _bsVencidos
             grid.DataSource = _bsVencidos
 
             Call Loading_Fim(False)
