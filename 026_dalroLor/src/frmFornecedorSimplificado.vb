@@ -517,6 +517,7 @@ Public Class frmFornecedorSimplificado
 
             formularioSintegra.Controls.Add(windowsBrowserSintegra)
             formularioSintegra.ShowDialog()
+            formularioSintegra.Dispose()
         Catch exception As Exception
             Call Trata_Erros($"{exception.Message}{vbNewLine}Natureza do Evento: {Reflection.MethodBase.GetCurrentMethod.Name}", Me.Name, Nothing)
         End Try
@@ -708,7 +709,7 @@ Public Class frmFornecedorSimplificado
 
             Return False
         Else
-            Return ValidarCnpjCpfDuplicado()
+            Return FornecedorEstrangeiro OrElse ValidarCnpjCpfDuplicado()
         End If
     End Function
 
@@ -765,6 +766,8 @@ Public Class frmFornecedorSimplificado
     End Sub
 
     Private Sub GravarEdicao()
+        If Not ValidarDadosInformados() Then Exit Sub
+
         Try
             Dim sqlAtualizacao As New StringBuilder()
             Dim cnpjSemFormato As String = txt_NrCNPJ.Text.RemoverPontosTracosParentesesBarra()
