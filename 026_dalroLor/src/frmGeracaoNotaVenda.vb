@@ -67,10 +67,11 @@ Public Class frmGeracaoNotaVenda
 
     Private Sub txtCarteira_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtCarteira.Validating
         Try
-            ' When the text is not numeric, Codigo_Pesquisado keeps whatever value it already
-            ' held.
+            ' When the text is not numeric, Codigo_Pesquisado is reset to zero.
             If IsNumeric(txtCarteira.Text) Then
                 Codigo_Pesquisado = txtCarteira.Text
+            Else
+                Codigo_Pesquisado = 0
             End If
 
             If Codigo_Pesquisado > 0 Then
@@ -150,6 +151,8 @@ Public Class frmGeracaoNotaVenda
         Try
             If IsNumeric(txtFormaPagamento.Text) Then
                 Codigo_Pesquisado = txtFormaPagamento.Text
+            Else
+                Codigo_Pesquisado = 0
             End If
 
             If Codigo_Pesquisado > 0 Then
@@ -393,6 +396,7 @@ Public Class frmGeracaoNotaVenda
         ' TextBox.
         Dim unitPriceTextBox As TextBox = DirectCast(e.Control, TextBox)
 
+        RemoveHandler unitPriceTextBox.KeyPress, AddressOf SomenteNumerosDecimal_KeyPress
         AddHandler unitPriceTextBox.KeyPress, AddressOf SomenteNumerosDecimal_KeyPress
         _editRow = dgvItensVenda.CurrentRow.Index
 
