@@ -184,6 +184,7 @@ Public Class frmGrupoMapaArmamentos
 		Dim localizado = FuncoesPraticagem.LocalizarDadosPorTag(controles, "TBL_GRUPO_MAPA_ARMAMENTO", "CD_CODIGO", codigo)
 
 		If (localizado) Then
+			If CStr(codigoAtual) <> codigo Then ReDim Vetor_Dados_Anterior(0)
 			ControlarBotoes(LOCALIZAR_REGISTRO)
 			codigoAtual = txtCodigo.Text
 			Dim codigoNumerico As Long
@@ -269,6 +270,8 @@ Public Class frmGrupoMapaArmamentos
 	End Sub
 
 	Private Sub Excluir()
+		If Not btnExcluir.Enabled Then Exit Sub
+
 		' The delete only runs for an existing record with a numeric code. Otherwise the button
 		' acts as "cancel the new record" and clears the form.
 		If btnExcluir.Enabled And IsNumeric(txtCodigo.Text) Then
@@ -352,6 +355,8 @@ Public Class frmGrupoMapaArmamentos
 		Call ControlarBotoes(ADICIONAR_REGISTRO)
 		' Resetting to 0 lets the Validating handler look up whatever code is typed next.
 		codigoAtual = 0
+		' A new record saved next is not compared with the record shown before.
+		ReDim Vetor_Dados_Anterior(0)
 
 		frm_Principal.st_Status.Text = "Pronto."
 		Return True
@@ -379,8 +384,8 @@ Public Class frmGrupoMapaArmamentos
 		If podeNavegar Then
 			ChamarFormularioPesquisa()
 			' ChamarFormularioPesquisa sets Codigo_Pesquisado to 0 before the dialog, so if the
-			' dialog closes without setting it, 0 is looked up.
-			Localizar(Codigo_Pesquisado)
+			' dialog closes without setting it, nothing is looked up.
+			If CStr(Codigo_Pesquisado) <> "0" Then Localizar(Codigo_Pesquisado)
 		End If
 	End Sub
 
@@ -453,7 +458,7 @@ Public Class frmGrupoMapaArmamentos
 						FuncoesPraticagem.SetarFocoBarMenu(Me, barMenu)
 						frm_Principal.ErrorProvider.Clear()
 						' The snapshot is taken first, so Grava_Vetor_Dados_Tela can compare it
-						' with the values from the previous lookup, which then become the next
+						' with the values from the previous lookup of the same record, which then become the next
 						' baseline.
 						Vetor_Dados_Atual = Carrega_Vetor_Dados_Tela(Me)
 
@@ -496,5 +501,6 @@ Public Class frmGrupoMapaArmamentos
 
 		Dim pesquisa As New frmPesquisaPadraoPraticagem(parametros, 0)
 		pesquisa.ShowDialog()
+		pesquisa.Dispose()
 	End Function
 End Class
