@@ -19,6 +19,7 @@ Public Class frmGuiaTrafego
     Dim _cidade As Mivorio.Empresarial.Entities.Entidades.Cidade
     Private _itensNotaFiscal As New List(Of Object)
     Private _material As Mivorio.Empresarial.Entities.Materiais.Material
+    Private _produtosPreenchidos As Boolean
 
     Private Sub Carrega_Imagens()
         Try
@@ -43,7 +44,7 @@ Public Class frmGuiaTrafego
     ''' <summary>
     ''' DocumentCompleted fires for every page and frame the portal loads, so the whole sequence
     ''' runs on each load. Each step first checks that its element id exists, so only the steps for
-    ''' tabs present on the current page do anything.
+    ''' tabs present on the current page do anything. The products are entered only once.
     ''' </summary>
     Private Sub navegador_DocumentCompleted(sender As Object, e As WebBrowserDocumentCompletedEventArgs) Handles navegador.DocumentCompleted
         Try
@@ -59,11 +60,14 @@ Public Class frmGuiaTrafego
     End Sub
 
     Private Sub AcessarGuiaTrafego()
-        ' Links are picked by position: the fifth anchor under "top", then the eighth under
-        ' "conteudo". The Count check only guarantees that index 7 exists.
+        ' Links are picked by position among all anchors of the page (HtmlElement.Document is the
+        ' whole page): the fifth, then the eighth. The Count checks only guarantee that indexes 4
+        ' and 7 exist.
         If IsNothing(navegador.Document.GetElementById("FormEfetuarLoginUsuarioRequerente")) = False Then
             Dim Pagina As HtmlElement = navegador.Document.GetElementById("top")
-            Pagina.Document.GetElementsByTagName("a")(4).InvokeMember("click")
+            If Pagina.Document.GetElementsByTagName("a").Count > 4 Then
+                Pagina.Document.GetElementsByTagName("a")(4).InvokeMember("click")
+            End If
 
             Dim paginaCampos As HtmlElement = navegador.Document.GetElementById("conteudo")
 
@@ -79,10 +83,10 @@ Public Class frmGuiaTrafego
 
             Dim Documento As HtmlElement = navegador.Document.GetElementById("aba1")
 
-            ' The field is located through the eighth table row of aba1. The value comes from
+            ' The field is located through the eighth table row of the page. The value comes from
             ' whichever form opened this one, as recorded in frm_Chamou.
-            Documento.Document.GetElementsByTagName("tr")(7).GetElementsByTagName("input").GetElementsByName("nuNotaFiscal")(0).InnerText = If(frm_Chamou = "frm_Notas_Faturamento", frm_Notas_Faturamento.ed_Documento.Text, frm_Outras_Notas.ed_Documento.Text)
-            Documento.Document.GetElementsByTagName("tr")(7).GetElementsByTagName("input").GetElementsByName("dtEmissao")(0).InnerText = If(frm_Chamou = "frm_Notas_Faturamento", frm_Notas_Faturamento.txt_DtEmissao.Text, frm_Outras_Notas.txt_DtEmissao.Text)
+            Documento.Document.GetElementsByTagName("tr")(7).GetElementsByTagName("input").GetElementsByName("nuNotaFiscal")(0).SetAttribute("value", If(frm_Chamou = "frm_Notas_Faturamento", frm_Notas_Faturamento.ed_Documento.Text, frm_Outras_Notas.ed_Documento.Text))
+            Documento.Document.GetElementsByTagName("tr")(7).GetElementsByTagName("input").GetElementsByName("dtEmissao")(0).SetAttribute("value", If(frm_Chamou = "frm_Notas_Faturamento", frm_Notas_Faturamento.txt_DtEmissao.Text, frm_Outras_Notas.txt_DtEmissao.Text))
 
             Call PreencherAtividadeEmpresaOrigem()
             Call SelecionarResponsavelAssinaturaGuiaTrafego()
@@ -141,7 +145,8 @@ Public Class frmGuiaTrafego
     End Sub
 
     Private Sub PreencherProdutos()
-        If IsNothing(navegador.Document.GetElementById("aba7")) = False Then
+        If IsNothing(navegador.Document.GetElementById("aba7")) = False AndAlso Not _produtosPreenchidos Then
+            _produtosPreenchidos = True
             Dim htmlElement As HtmlElement = navegador.Document.GetElementById("aba7")
             ' Items are filled one after another, and each filled item waits 10 s plus the
             ' state/city waits. Three items hold the window for at least 30 s.
