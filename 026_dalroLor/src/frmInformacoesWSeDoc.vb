@@ -271,6 +271,7 @@ Public Class frmInformacoesWSeDoc
                 MsgBox(String.Format("Chave de acesso não configurada para o usuário {0}.", Variaveis.Codigo_Usuario), MsgBoxStyle.Information, "Atenção")
                 Me.Close()
                 Me.Dispose()
+                Exit Sub
             End If
 
             url = Funcoes.retornarValorConsulta(Of String)(String.Format("SELECT DS_URL FROM TBL_CONFIGURACOES_EDOC_RELATORIOS WHERE CD_FILIAL = {0}", Variaveis.Codigo_Filial), "", False)
@@ -292,6 +293,7 @@ Public Class frmInformacoesWSeDoc
                 MsgBox("Informações para envio EDoc não configuradas!", MsgBoxStyle.Information, "Atenção")
                 Me.Close()
                 Me.Dispose()
+                Exit Sub
             End If
 
             ' The access key is placed in the request path, giving
