@@ -43,12 +43,14 @@ Public Class frmManutencaoTabelasContabeis
     Private Sub cmbOrigem_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbOrigem.SelectedIndexChanged
         Select Case cmbOrigem.SelectedIndex
             Case 0, 2
+                dgvDetalhamento.DataSource = Nothing
                 txtTipoDocumento.Enabled = False
                 btnTipoDocumento.Enabled = False
 
                 txtTipoDocumento.Text = ""
                 lblTipoDocumento.Text = ""
             Case 1
+                dgvDetalhamento.DataSource = Nothing
                 btnTipoDocumento.Enabled = True
                 txtTipoDocumento.Enabled = True
         End Select
@@ -130,8 +132,9 @@ Public Class frmManutencaoTabelasContabeis
 
     Private Sub btnExecutar_Click(sender As Object, e As EventArgs) Handles btnExecutar.Click
         Try
-            ' Nothing runs without rows or a new table code.
-            If dgvDetalhamento.RowCount <= 0 OrElse String.IsNullOrEmpty(txtNovaTabelaContabil.Text) Then
+            ' Nothing runs without rows or exactly one new table code.
+            If dgvDetalhamento.RowCount <= 0 OrElse String.IsNullOrEmpty(FormatarListaCodigos(txtNovaTabelaContabil.Text)) OrElse
+                FormatarListaCodigos(txtNovaTabelaContabil.Text).Contains(",") Then
                 Exit Sub
             End If
             Dim i As Integer
@@ -350,6 +353,13 @@ Public Class frmManutencaoTabelasContabeis
         lblNovaTabelaContabil.Text = ""
         lblTabelaContabil.Text = ""
         lblTipoDocumento.Text = ""
+
+        txtCarteira.Text = ""
+        txtEntidade.Text = ""
+        txtFormaPagamento.Text = ""
+        txtNovaTabelaContabil.Text = ""
+        txtTabelaContabil.Text = ""
+        txtTipoDocumento.Text = ""
 
         txtDataFinal.Text = DateTime.Now.ToString("dd/MM/yyyy")
         txtDataInicial.Text = DateTime.Now.ToString("dd/MM/yyyy")
