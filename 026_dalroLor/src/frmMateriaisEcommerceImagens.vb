@@ -420,14 +420,20 @@ Public Class frmMateriaisEcommerceImagens
             Dim request As Net.WebRequest = System.Net.WebRequest.Create(txtCaminhoImagem.Text)
             request.ContentType = "text/xml"
 
-            Dim stream As IO.Stream = request.GetResponse().GetResponseStream
-            pcxImagem.Image = Image.FromStream(stream)
+            Using response As Net.WebResponse = request.GetResponse()
+                Using stream As IO.Stream = response.GetResponseStream
+                    Using imagem As Image = Image.FromStream(stream)
+                        pcxImagem.Image = New Bitmap(imagem)
+                    End Using
+                End Using
+            End Using
             pcxImagem.SizeMode = PictureBoxSizeMode.StretchImage
 
             Application.DoEvents()
 
         Catch ex As Exception
             pcxImagem.InitialImage = Nothing
+            pcxImagem.Image = Nothing
 
         End Try
 
