@@ -110,7 +110,7 @@ Partial Public Class frmOrdemServicoPraticagemManobras
         ' An order with no registered services always passes.
         If ExistemItensCadastrados > 0 Then
             Dim SQL As New StringBuilder
-            SQL.Append("SELECT COUNT(MANOBRAS_PRATICO.CD_PRATICAGEM_PRATICO) ")
+            SQL.Append("SELECT COUNT(DISTINCT MANOBRAS.CD_ITEM) ")
             SQL.Append("  FROM TBL_ORDEM_SERVICO_PRATICAGEM_MANOBRAS MANOBRAS ")
             SQL.Append("  JOIN TBL_ORDEM_SERVICO_PRATICAGEM_MANOBRAS_PRATICO MANOBRAS_PRATICO ")
             SQL.Append("    ON MANOBRAS.CD_ORDEM = MANOBRAS_PRATICO.CD_ORDEM ")
@@ -118,7 +118,7 @@ Partial Public Class frmOrdemServicoPraticagemManobras
             SQL.Append(String.Format("WHERE MANOBRAS.CD_ORDEM = {0}", codigoOrdem))
 
             Dim ExistemPraticos As Integer = retornarValorConsulta(Of Integer)(SQL.ToString, Nothing, False)
-            If ExistemPraticos = 0 Then
+            If ExistemPraticos < ExistemItensCadastrados Then
                 MsgBox(String.Format("Configuração do usuário exige informação de praticos ao serviço.{0}Existem serviços sem práticos!", Chr(13) & Chr(10)), MsgBoxStyle.Exclamation, "Mivorio Empresarial")
                 Return False
             End If
