@@ -319,10 +319,12 @@ Public Class frmOrdemServicoPraticagemManobrasPraticante
 
         If (FuncoesPraticagem.LocalizarDadosPorTag(Me.Controls, "TBL_ORDEM_SERVICO_PRATICAGEM_MANOBRAS_PRATICANTE", consulta) = True) Then
 
-            ControlarBotoes(LOCALIZAR_REGISTRO)
-
             ' rotina que atribui código interno ao formulário para usar no log
             Me.codigoIdAtual = retornarValorConsulta(Of Integer)(String.Format("Select CD_ID from TBL_ORDEM_SERVICO_PRATICAGEM_MANOBRAS_PRATICANTE where CD_ORDEM = {0} and CD_ITEM_ORDEM = {1} and CD_ITEM = {2}", Me.txtLancamento.Text, Me.txtItemOrdem.Text, codigoItem))
+
+            ReDim Vetor_Dados_Anterior(0)
+
+            ControlarBotoes(LOCALIZAR_REGISTRO)
 
         Else
 
@@ -400,6 +402,11 @@ Public Class frmOrdemServicoPraticagemManobrasPraticante
 
             Me.estado = "NORMAL"
 
+            If Me.codigoIdAtual = 0 Then
+                ReDim Vetor_Dados_Anterior(0)
+                Me.codigoIdAtual = retornarValorConsulta(Of Integer)(String.Format("Select CD_ID from TBL_ORDEM_SERVICO_PRATICAGEM_MANOBRAS_PRATICANTE where CD_ORDEM = {0} and CD_ITEM_ORDEM = {1} and CD_ITEM = {2}", Me.txtLancamento.Text, Me.txtItemOrdem.Text, Me.txtItem.Text))
+            End If
+
             ControlarBotoes(LOCALIZAR_REGISTRO)
 
             PesquisarDadosGrid()
@@ -429,7 +436,7 @@ Public Class frmOrdemServicoPraticagemManobrasPraticante
     Private Sub Excluir()
 
 
-        If btnExcluir.Enabled = True And txtItem.Enabled = False Then
+        If btnExcluir.Enabled = True And txtItem.Text <> "" Then
 
             frm_Principal.st_Status.Text = "Aguarde... Excluíndo Dados."
 
@@ -523,7 +530,11 @@ Public Class frmOrdemServicoPraticagemManobrasPraticante
                     If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, _
                               My.Application.Info.Title) = MsgBoxResult.Yes Then
 
-                        Gravar()
+                        If Not Gravar() Then
+
+                            GoTo Final
+
+                        End If
 
                     End If
 
@@ -692,6 +703,8 @@ Final:
             frm_Principal.st_Status.Text = "Pronto."
 
             If bdsPesquisa.Count = 0 Then
+
+                txtTotalQuantidade.Text = bdsPesquisa.Count
 
                 Return False
 
