@@ -273,10 +273,10 @@ Public Class frmPesquisaPadraoPraticagem
                dgv_Pesquisa.MultiSelect = Me.configuracoesPesquisa.habilitaMultSelecao
 
                If Me._pesquisarAutomatico Then
+                    Me.txt_Texto.Text = Me.configuracoesPesquisa.textoPesquisa
                     Pesquisar()
                     Me.Size = New Point(356, 317)
                     Me.pnl_Filtros_Pesquisa.Visible = Me.configuracoesPesquisa.habilitarFiltro
-                    Me.txt_Texto.Text = Me.configuracoesPesquisa.textoPesquisa
                End If
           Catch ex As Exception
                Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
@@ -362,7 +362,7 @@ Public Class frmPesquisaPadraoPraticagem
                     ElseIf (configuracoesPesquisa.sqlPesquisa.Contains("WHERE") AndAlso
                              Me.configuracoesPesquisa.GetMetodoPesquisaCampo(cmb_Campos.SelectedIndex)) Then
 
-                         Str_Where = $" AND ({campoInteresse} LIKE '{IIf(Me.cmb_Metodo.SelectedIndex = 0, "", "%")}%{EscaparTextoSql(Me.txt_Texto.Text)}%')"
+                         Str_Where = $" AND ({campoInteresse} LIKE '{IIf(Me.cmb_Metodo.SelectedIndex = 0, "", "%")}{EscaparTextoSql(Me.txt_Texto.Text)}%')"
 
                     ElseIf (configuracoesPesquisa.sqlPesquisa.Contains("WHERE")) Then
 
