@@ -238,6 +238,8 @@ Public Class frmPraticagemArmador
             ' lblPais has no Tag, so the country name must be fetched separately after every load.
             Call BuscaNomePesquisaSecundaria(Me.txtPais.Text, "TBL_ENDERECO_PAIS", Me.lblPais, Me.txtPais, "DS_PAIS", "CD_PAIS", "", True, False)
 
+            If CStr(codigoAtual) <> Me.txtCodigo.Text Then ReDim Vetor_Dados_Anterior(0)
+
             Call ControlarBotoes(LOCALIZAR_REGISTRO)
 
             ' Val turns the text into a number for the filter. For example, "0042" becomes 42 and
@@ -345,7 +347,7 @@ Public Class frmPraticagemArmador
                 Call Novo(False)
                 Exit Sub
             End If
-        ElseIf MsgBox("Cancelar Cadastro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) <> MsgBoxResult.No Then
+        ElseIf btnExcluir.Enabled = True AndAlso MsgBox("Cancelar Cadastro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) <> MsgBoxResult.No Then
             Call Novo(False)
         End If
     End Sub
@@ -412,6 +414,7 @@ Public Class frmPraticagemArmador
 
         ' Resetting to 0 lets txtCodigo_Validating treat any typed code as a new lookup.
         codigoAtual = 0
+        ReDim Vetor_Dados_Anterior(0)
 
         frm_Principal.st_Status.Text = "Pronto."
         Return True
@@ -522,7 +525,7 @@ Public Class frmPraticagemArmador
 
                         ' Vetor_Dados_Anterior starts as a one-element array, so no change-log
                         ' entry is written until a record has been located once. After that, each
-                        ' locate compares the new screen snapshot with the previous one.
+                        ' locate of the same record compares the new screen snapshot with the previous one.
                         If Vetor_Dados_Anterior.Length > 1 Then
                             Call Grava_Vetor_Dados_Tela(Me, "TBL_PRATICAGEM_ARMADOR", Me.txtCodigo.Text, Vetor_Dados_Atual, Vetor_Dados_Anterior)
                         End If
@@ -576,6 +579,7 @@ Public Class frmPraticagemArmador
 
         Dim formPesquisa = New frmPesquisaPadraoPraticagem(configuracaoPesquisa, 0)
         formPesquisa.ShowDialog()
+        formPesquisa.Dispose()
     End Function
 #End Region
 
