@@ -233,14 +233,19 @@ Public Class frmPraticagemManutencaoApontamentoViagens
     Private Function Gravar() As Boolean
         If statusApontamento <> "1" OrElse Not btnSalvar.Enabled OrElse Not ValidarDadosInformados() Then Return False
 
+        Dim emTransacao As Boolean = False
         Try
             Dim listaOrdens() As String = Split(txtOrdem.Text, ";")
 
-            For Each codigoOrdem In listaOrdens
+            ConexaoBd.CnBanco.BeginTrans()
+            emTransacao = True
+            For Each codigoOrdem In listaOrdens.Distinct()
                 ConexaoBd.CnBanco.Execute(String.Format("INSERT INTO TBL_PRATICAGEM_MANUTENCAO_APONTAMENTO_VIAGENS VALUES({0},{1},'{2}',{3},{4},'{5}','{6}')",
                                 txtApontamento.Text, codigoOrdem, txtObservacao.Text.Replace("'", "''"), Variaveis.Codigo_Usuario, Variaveis.Codigo_Usuario,
                                 Busca_DataHora_Servidor(4), Busca_DataHora_Servidor(4)))
             Next
+            ConexaoBd.CnBanco.CommitTrans()
+            emTransacao = False
 
             estado = "NORMAL"
             ControlarBotoes(LOCALIZAR_REGISTRO)
@@ -248,6 +253,7 @@ Public Class frmPraticagemManutencaoApontamentoViagens
 
             Return True
         Catch ex As Exception
+            If emTransacao Then ConexaoBd.CnBanco.RollbackTrans()
             Trata_Erros(ex.Message & ControlChars.NewLine & "Natureza do Evento: " &
                         System.Reflection.MethodInfo.GetCurrentMethod.Name, "", Nothing)
         End Try
@@ -269,7 +275,7 @@ Public Class frmPraticagemManutencaoApontamentoViagens
             Loading_Inicia(False)
             Try
                 Deleta_Dados("TBL_PRATICAGEM_MANUTENCAO_APONTAMENTO_VIAGENS",
-                             String.Format("CD_ORDEM = {0} and CD_APONTAMENTO = {1}", txtOrdem.Text, txtApontamento.Text))
+                             String.Format("CD_ORDEM IN ({0}) and CD_APONTAMENTO = {1}", txtOrdem.Text.Replace(";", ","), txtApontamento.Text))
             Catch ex As Exception
                 Trata_Erros($"{ex.Message}{ControlChars.NewLine}" &
                             $"Natureza do Evento: {Reflection.MethodInfo.GetCurrentMethod.Name}", Me.Name, Nothing)
@@ -336,7 +342,8 @@ Public Class frmPraticagemManutencaoApontamentoViagens
                 btnNovo.Enabled = False
                 btnSalvar.Enabled = False
                 btnExcluir.Enabled = False
-                ControlarBotoes(3)
+                btnCancelar.Enabled = False
+                FuncoesPraticagem.DesabilitarControles(pnlOrdem.Controls, False)
             Else
                 Select Case Comando
                     Case 1 '-> Adicionar.
@@ -351,6 +358,8 @@ Public Class frmPraticagemManutencaoApontamentoViagens
                             txtOrdem.Enabled = True
                             txtObservacao.Enabled = True
                             frm_Principal.ErrorProvider.Clear()
+                            Loading_Fim(False)
+                        Else
                             Loading_Fim(False)
                         End If
                     Case 3 '-> Localizar.
