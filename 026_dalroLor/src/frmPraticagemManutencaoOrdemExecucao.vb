@@ -91,12 +91,13 @@ Public Class frmPraticagemManutencaoOrdemExecucao
         parametros.tabelaPesquisa = "TBL_MATERIAIS"
         parametros.sqlPesquisa = "SELECT CD_MATERIAL, DS_MATERIAL FROM TBL_MATERIAIS "
         parametros.filtroSqlPesquisa = " X_SERVICO = 1 "
-        Dim _frm As New frmPesquisaPadraoPraticagem(parametros)
-        _frm.ShowDialog()
+        Using _frm As New frmPesquisaPadraoPraticagem(parametros)
+            _frm.ShowDialog()
 
-        ' Cancelling the dialog clears any previous service filter rather than keeping it.
-        txtServico.Text = If(SelecionouRegistroPesquisa, _frm.codigoSelecionados, "")
-        lblServico.Text = If(SelecionouRegistroPesquisa, "*Seleção multipla", "")
+            ' Cancelling the dialog clears any previous service filter rather than keeping it.
+            txtServico.Text = If(SelecionouRegistroPesquisa, _frm.codigoSelecionados, "")
+            lblServico.Text = If(SelecionouRegistroPesquisa, "*Seleção multipla", "")
+        End Using
     End Sub
 
     Private Sub CamposNumerico_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtFuncionario.KeyPress, txtLancha.KeyPress
