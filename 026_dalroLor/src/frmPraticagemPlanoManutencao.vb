@@ -340,6 +340,7 @@ Public Class frmPraticagemPlanoManutencao
 
             ' The mode is set only after the fields are filled, because LOCALIZAR_REGISTRO
             ' snapshots the screen data for the change log.
+            ReDim Vetor_Dados_Anterior(0)
             ControlarBotoes(LOCALIZAR_REGISTRO)
 
             BuscaNomePesquisaSecundaria(txtLancha.Text, "TBL_PRATICAGEM_LANCHA",
@@ -458,9 +459,9 @@ Public Class frmPraticagemPlanoManutencao
             Provider_Erro(frm_Principal.ErrorProvider, txtPlano, "É necessário informar o nome do Plano de manutenção.", ErrorIconAlignment.MiddleLeft)
         End If
 
-        ' This also catches the one-active-plan conflict, under the "lancha" message. The call
-        ' clears txtLancha in that case.
-        If Not IsNumeric(txtLancha.Text) Or PesquisarPlanoAtivoLancha(txtLancha.Text) Then
+        ' For an active plan this also catches the one-active-plan conflict, under the "lancha"
+        ' message. The call clears txtLancha in that case.
+        If Not IsNumeric(txtLancha.Text) OrElse (cmbAtivo.SelectedIndex = 0 AndAlso PesquisarPlanoAtivoLancha(txtLancha.Text)) Then
             Provider_Erro(frm_Principal.ErrorProvider, txtLancha, "É obrigatório informar a lancha", ErrorIconAlignment.MiddleLeft)
         End If
 
@@ -528,10 +529,10 @@ Public Class frmPraticagemPlanoManutencao
         If GravouRegistro = True Then
             frm_Nome = Me.Name
             Codigo_Pesquisado = 0
-            ' The search form is shown modally, so Localizar runs only after it closes and reads
-            ' whatever Codigo_Pesquisado holds then.
+            ' The search form is shown modally, so Localizar runs only after it closes, and only
+            ' when a code was chosen.
             ChamarFormularioPesquisa()
-            Call Localizar(Codigo_Pesquisado)
+            If Codigo_Pesquisado <> 0 Then Call Localizar(Codigo_Pesquisado)
         End If
     End Sub
 
