@@ -338,7 +338,7 @@ Public Class frmPraticagemPraticante
             ElseIf btnEditar.Enabled = False AndAlso btnSalvar.Enabled AndAlso txtNome.Text <> "" AndAlso MsgBox("Salvar Registro?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then
                 If ValidarDadosInformados() Then
                     ' A failed save returns False, so callers keep the current entry.
-                    Return Gravar()
+                    If Not Gravar() Then Return False
                 Else
                     Return False
                 End If
@@ -377,7 +377,7 @@ Public Class frmPraticagemPraticante
 
         If validacao Then
             ChamarFormularioPesquisa()
-            Localizar(Codigo_Pesquisado, True)
+            If Val(Codigo_Pesquisado) <> 0 Then Localizar(Codigo_Pesquisado, True)
 
         End If
     End Sub
