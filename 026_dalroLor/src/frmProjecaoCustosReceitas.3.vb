@@ -296,9 +296,9 @@ Partial Public Class frmProjecaoCustosReceitas
             frm_Nome = Me.Name
             Centra_Pesquisa(frm_PesqContabil_Plano_Contas_Gerencial, "", False, False)
 
-            ' The account is validated only when the field is still blank after the search, and a
-            ' filled field is left as it is.
-            If String.IsNullOrWhiteSpace(txtContaGerencial.Text) Then
+            ' The account is validated only when the field was filled by the search, and a blank
+            ' field is left as it is.
+            If Not String.IsNullOrWhiteSpace(txtContaGerencial.Text) Then
                 If ValidaContaGerencial() Then
 
                     ''Envia Tecla TAB para atualizar o Campo
@@ -390,9 +390,11 @@ Partial Public Class frmProjecaoCustosReceitas
 
                 If .RecordCount = 0 Then
                     Provider_Erro(frm_Principal.ErrorProvider, txtVeiculo, "Nenhum Registro com este Código", ErrorIconAlignment.MiddleLeft)
+                    .Close()
                     Return False
                 Else
                     lblVeiculo.Text = .Fields("DS_VEICULO").Value
+                    .Close()
                     Provider_Erro(frm_Principal.ErrorProvider, txtVeiculo, "", ErrorIconAlignment.MiddleLeft)
 
                     Return True
