@@ -31,6 +31,10 @@ Partial Public Class frmProjecaoCustosReceitas
 
                 sSql.Clear()
 
+                If RecordSet.RecordCount = 0 Then
+                    Mensagem = "Nenhum Registro com este Código."
+                End If
+
                 If Mensagem.Equals("") Then
                     lblContaGerencial.Text = RecordSet.Fields("DS_CONTA_GERENCIAL").Value
                     ' The cost centre code is copied only when the stored value is numeric. A null
@@ -176,10 +180,12 @@ Partial Public Class frmProjecaoCustosReceitas
                     If .RecordCount = 0 Then
                         Provider_Erro(frm_Principal.ErrorProvider, txtCentroCusto, "Nenhum Registro com este Código.",
                                       ErrorIconAlignment.MiddleLeft)
+                        .Close()
                         Return False
                     End If
 
                     lblCentroCusto.Text = .Fields("DS_CENTRO_CUSTO").Value
+                    .Close()
                     Provider_Erro(frm_Principal.ErrorProvider, txtCentroCusto, "", ErrorIconAlignment.MiddleLeft)
                     Return True
                 End With
@@ -287,10 +293,12 @@ Partial Public Class frmProjecaoCustosReceitas
                     If .RecordCount = 0 Then
                         Provider_Erro(frm_Principal.ErrorProvider, txtObra, "Nenhum Registro com este Código",
                                       ErrorIconAlignment.MiddleLeft)
+                        .Close()
                         Return False
                     End If
 
                     lblObra.Text = .Fields("DS_OBRA").Value
+                    .Close()
                     Provider_Erro(frm_Principal.ErrorProvider, txtObra, "", ErrorIconAlignment.MiddleLeft)
                     Return True
                 End With
@@ -397,6 +405,7 @@ Partial Public Class frmProjecaoCustosReceitas
                         ' the typed text.
                         txtColaborador.Text = .Fields("CD_ENTIDADE").Value
                         lblColaborador.Text = .Fields("DS_ENTIDADE").Value
+                        .Close()
 
                         Provider_Erro(frm_Principal.ErrorProvider, txtColaborador, "", ErrorIconAlignment.MiddleLeft)
                         Return True
@@ -407,6 +416,7 @@ Partial Public Class frmProjecaoCustosReceitas
                         ' enabled.
                         If txtColaborador.Enabled = True Then
                             txtColaborador.Focus()
+                            .Close()
                             Return False
                         End If
                     End If
