@@ -61,7 +61,7 @@ Partial Public Class frmProjecaoCustosReceitas
                     .AddNew()
                     ' The item number is written to txtItem here so CD_ITEM below is filled on
                     ' insert.
-                    txtItem.Text = Busca_MaxItem("CD_ID", "DBO.TBL_CONTRATOS_GESTAO_CUSTOS", String.Format(" CD_CONTRATO = {0} ", ToLong(Me.edLancamento.Text, 0)))
+                    txtItem.Text = Busca_MaxItem("CD_ITEM", "DBO.TBL_CONTRATOS_GESTAO_CUSTOS", String.Format(" CD_CONTRATO = {0} ", ToLong(Me.edLancamento.Text, 0)))
                     .Fields("CD_USUARIO").Value = Codigo_Usuario
                     ' Creation user and date are set only on insert. The update user and date
                     ' below are written on every save.
