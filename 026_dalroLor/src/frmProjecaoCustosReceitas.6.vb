@@ -69,8 +69,8 @@ Partial Public Class frmProjecaoCustosReceitas
         End Try
     End Sub
     ''' <summary>
-    ''' Renumbers CD_ITEM from 1 for every row of the contract. The query sets no order, so
-    ''' numbering follows the order the rows are returned in.
+    ''' Renumbers CD_ITEM from 1 for every row of the contract. Rows are read in CD_ITEM order, so
+    ''' numbering keeps the existing sequence.
     ''' </summary>
     Private Sub AtualizaItem()
         Try
@@ -86,6 +86,7 @@ Partial Public Class frmProjecaoCustosReceitas
 
                 str_Sql.Append("SELECT * FROM DBO.TBL_CONTRATOS_GESTAO_CUSTOS ")
                 str_Sql.Append(String.Format("WHERE CD_CONTRATO = {0} ", Cd_Contrato))
+                str_Sql.Append("ORDER BY CD_ITEM, CD_ID ")
 
                 Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, RC_Resultado, str_Sql.ToString())
                 str_Sql.Clear()
