@@ -91,6 +91,7 @@ Public Class frmRelatorioEstoqueCdo
         ' An empty year, or one above 3000, falls back to the current year before the previous
         ' balance is reloaded.
         If String.IsNullOrEmpty(txtAno.Text) OrElse
+           Not IsNumeric(txtAno.Text) OrElse
            txtAno.Text > 3000 Then
             txtAno.Text = DateTime.Now.Year
         End If
@@ -120,15 +121,16 @@ Public Class frmRelatorioEstoqueCdo
 
     Private Sub CarregarInformacoesBasicas()
         txtAno.Text = DateTime.Now.Year
+
+        txtSaldoAnteriorCascaProprio.Text = 0
+        txtSaldoAnteriorCascaTerceiro.Text = 0
+        txtArrozBeneficiado.Text = 0
+
         ' Months are listed January to December, so index 0 is January.
         cbxMes.SelectedIndex = DateTime.Now.Month - 1
 
         LimparLabels(pnlFiltros)
         LimparLabels(pnlCabecalho)
-
-        txtSaldoAnteriorCascaProprio.Text = 0
-        txtSaldoAnteriorCascaTerceiro.Text = 0
-        txtArrozBeneficiado.Text = 0
     End Sub
 
     Private Sub ChamarRelatorio()
