@@ -213,6 +213,7 @@ Public Class frmRelatorioGeralCompras
 
     Private Sub btnTransportador_Click(sender As Object, e As EventArgs) Handles btnTransportador.Click
         Variaveis.frm_Nome = Me.Name
+        Variaveis.SelecionouRegistroPesquisa = False
         Call Procedures.Centra_Pesquisa(frm_PesqEntidades, "TRANSPORTADOR", False, False)
         If Variaveis.SelecionouRegistroPesquisa Then
             txtTransportador.Text = Variaveis.codigos_Pesquisados
@@ -224,7 +225,7 @@ Public Class frmRelatorioGeralCompras
 
     Private Sub btnNatureza_Click(sender As Object, e As EventArgs) Handles btnNatureza.Click
         Variaveis.frm_Nome = Me.Name
-        Variaveis.SelecionouRegistroPesquisa = True
+        Variaveis.SelecionouRegistroPesquisa = False
         Call Procedures.Centra_Pesquisa(frm_PesqCME, "frm_CME", False, False)
         If Variaveis.SelecionouRegistroPesquisa Then
             txtNatureza.Text = Variaveis.codigos_Pesquisados
@@ -234,7 +235,7 @@ Public Class frmRelatorioGeralCompras
 
     Private Sub btnProduto_Click(sender As Object, e As EventArgs) Handles btnProduto.Click
         Variaveis.frm_Nome = Me.Name
-        Variaveis.SelecionouRegistroPesquisa = True
+        Variaveis.SelecionouRegistroPesquisa = False
         Call Procedures.Centra_Pesquisa(frm_PesqMateriais, "frm_Materiais", False, False)
         If Variaveis.SelecionouRegistroPesquisa Then
             txtProduto.Text = Variaveis.codigos_Pesquisados
@@ -244,6 +245,7 @@ Public Class frmRelatorioGeralCompras
 
     Private Sub btnSubGrupo_Click(sender As Object, e As EventArgs) Handles btnSubGrupo.Click
         Variaveis.frm_Nome = Me.Name
+        Variaveis.SelecionouRegistroPesquisa = False
         Call Procedures.Centra_Pesquisa(frm_PesqMateriais_SubGrupo, "frm_Materiais_SubGrupo", False, False)
         If Variaveis.SelecionouRegistroPesquisa Then
             txtSubGrupo.Text = Variaveis.codigos_Pesquisados
@@ -253,6 +255,7 @@ Public Class frmRelatorioGeralCompras
 
     Private Sub btnTipoDocumento_Click(sender As Object, e As EventArgs) Handles btnTipoDocumento.Click
         Variaveis.frm_Nome = Me.Name
+        Variaveis.SelecionouRegistroPesquisa = False
         Call Procedures.Centra_Pesquisa(frm_PesqTipo_Documentos, "frm_Tipo_Documentos", False, False)
         If Variaveis.SelecionouRegistroPesquisa Then
             txtTipoDocumento.Text = Variaveis.codigos_Pesquisados
