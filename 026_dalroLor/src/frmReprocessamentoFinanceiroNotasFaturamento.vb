@@ -91,7 +91,7 @@ Public Class frmReprocessamentoFinanceiroNotasFaturamento
 
         Dim infoAtualizacao = RepositorioBaseEmpresarial.ObterInstancia.BuscarPorQuery(RetornarSqlPesquisaDadosAtualizacao)
         Dim versao() As String = infoAtualizacao.versao.ToString.Split(".")
-        If versao(0) <> 20 OrElse versao(0) <> 2 OrElse versao(0) <> 1 OrElse versao(0) <> 0 OrElse CDate(infoAtualizacao.data.Date) > CDate(txtDataInicial.Text) _
+        If CDate(infoAtualizacao.data.Date) > CDate(txtDataInicial.Text) _
             Then
             If Not versao(0) >= 20 OrElse Not versao(0) >= 2 OrElse Not versao(0) >= 1 OrElse Not versao(0) >= 0 Then
                 MsgBox($"Data inicial dever maior a data {CDate(infoAtualizacao.data.Date.AddDays(-1).Date).ToString("dd/MM/yyyy")}!", MsgBoxStyle.Exclamation)
