@@ -239,7 +239,7 @@ Public Class frmUsuariosOperacoesAcertoFinanceiro
     Private Function Gravar() As Boolean
         ' A disabled Save button blocks the write, so the shortcut and Enter paths respect the
         ' include right, which is the only case that enables Save.
-        If btnSalvar.Enabled = False OrElse Not ValidarDadosInformados() Then
+        If btnSalvar.Enabled = False OrElse Not ValidarDadosInformados() OrElse Not VerificarDuplicidade() Then
             Return False
         Else
             Try
@@ -349,8 +349,8 @@ Public Class frmUsuariosOperacoesAcertoFinanceiro
                             btnOperacao.Enabled = True
                             txtOperacao.Text = ""
                             lblOperacao.Text = ""
-                            txtOperacao.Focus()
                             txtOperacao.Enabled = True
+                            txtOperacao.Focus()
                             frm_Principal.ErrorProvider.Clear()
                             Loading_Fim(False)
                         End If
