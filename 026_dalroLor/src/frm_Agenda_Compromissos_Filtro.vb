@@ -55,13 +55,13 @@ Public Class frm_Agenda_Compromissos_Filtro
                 ' below can then be appended with " AND " without checking whether it is the
                 ' first.
                 txt_DescCampo = "(CD_COMPROMISSO > 0)"
-                ' A code is added only when IsNumeric accepts the box, and its text goes into the
-                ' condition as typed. Terms come in this order: entity, user, department, date,
+                ' A code is added only when IsNumeric accepts the box, and its value goes into the
+                ' condition in invariant form. Terms come in this order: entity, user, department, date,
                 ' budget, order. Example: entity 15 and user 3 give "(CD_COMPROMISSO > 0) AND
                 ' (CD_ENTIDADE = 15) AND (CD_USUARIO_COMPROMISSO = 3)".
-                If IsNumeric(txt_Entidade.Text) Then txt_DescCampo = txt_DescCampo & " AND (CD_ENTIDADE = " & txt_Entidade.Text & ")"
-                If IsNumeric(txt_Usuario_Compromisso.Text) Then txt_DescCampo = txt_DescCampo & " AND (CD_USUARIO_COMPROMISSO = " & txt_Usuario_Compromisso.Text & ")"
-                If IsNumeric(txt_Departamento.Text) Then txt_DescCampo = txt_DescCampo & " AND (CD_DEPARTAMENTO = " & txt_Departamento.Text & ")"
+                If IsNumeric(txt_Entidade.Text) Then txt_DescCampo = txt_DescCampo & " AND (CD_ENTIDADE = " & CDbl(txt_Entidade.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
+                If IsNumeric(txt_Usuario_Compromisso.Text) Then txt_DescCampo = txt_DescCampo & " AND (CD_USUARIO_COMPROMISSO = " & CDbl(txt_Usuario_Compromisso.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
+                If IsNumeric(txt_Departamento.Text) Then txt_DescCampo = txt_DescCampo & " AND (CD_DEPARTAMENTO = " & CDbl(txt_Departamento.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
                 ' IsDate and CDate read the box with the current culture. Format rewrites the
                 ' value as yyyy-MM-dd so the SQL text does not depend on how it was typed. CONVERT
                 ' style 102 reads year first, and the equality matches only rows whose
@@ -69,8 +69,8 @@ Public Class frm_Agenda_Compromissos_Filtro
                 If IsDate(txt_DtEmissao.Text) Then
                     txt_DescCampo = txt_DescCampo & " AND (DT_COMPROMISSO = CONVERT(DATETIME, '" & Format(CDate(txt_DtEmissao.Text), "yyyy-MM-dd") & "', 102))"
                 End If
-                If IsNumeric(txtOrcamento.Text) Then txt_DescCampo = txt_DescCampo & " AND (CD_ORCAMENTO = " & txtOrcamento.Text & ")"
-                If IsNumeric(txtOrdemServico.Text) Then txt_DescCampo = txt_DescCampo & " AND (CD_ORDEM_SERVICO = " & txtOrdemServico.Text & ")"
+                If IsNumeric(txtOrcamento.Text) Then txt_DescCampo = txt_DescCampo & " AND (CD_ORCAMENTO = " & CDbl(txtOrcamento.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
+                If IsNumeric(txtOrdemServico.Text) Then txt_DescCampo = txt_DescCampo & " AND (CD_ORDEM_SERVICO = " & CDbl(txtOrdemServico.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
                 ' Text of only spaces adds no term. Single quotes are doubled so the text stays
                 ' inside the SQL literal: d'agua becomes 'd''agua%'.
                 If Trim(txt_Texto.Text) <> "" Then
@@ -259,7 +259,7 @@ Public Class frm_Agenda_Compromissos_Filtro
                         e.Cancel = True
                     Else
                         ' The label shows the client of the order, not the order number.
-                        lblOrdemServico.Text = .Fields("DS_CLIENTE").Value
+                        lblOrdemServico.Text = .Fields("DS_CLIENTE").Value & ""
                         Provider_Erro(frm_Principal.ErrorProvider, txtOrdemServico, "",
                                       ErrorIconAlignment.MiddleLeft)
                     End If
