@@ -57,10 +57,10 @@ Public Class frm_Agenda_Entidades
                 Cd_Where = Cd_Where & " AND (CD_ENTIDADE =" & txt_Entidade.Text & ")"
             End If
 
-            ' The range filter is switched on by the final date alone. The start-date validation
-            ' copies its value into the final date, so a filled start date always brings a final
-            ' date with it.
-            If IsDate(txt_DtFinal.Text) = True Then
+            ' The range filter is switched on only when both dates are valid. The start-date
+            ' validation copies its value into the final date, so a filled start date always brings
+            ' a final date with it.
+            If IsDate(txt_DtFinal.Text) = True AndAlso IsDate(txt_DtInicial.Text) = True Then
                 ' Both bounds are written as year-month-day so the server's reading does not
                 ' depend on the client's regional date order. BETWEEN includes both ends, and each
                 ' bound converts to midnight of its day.
