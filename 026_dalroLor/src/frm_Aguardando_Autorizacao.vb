@@ -34,10 +34,10 @@ Public Class frm_Aguardando_Autorizacao
 
             End Select
 
-            Me.Dispose()
-
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Name, Nothing)
+        Finally
+            Me.Dispose()
         End Try
     End Sub
 
