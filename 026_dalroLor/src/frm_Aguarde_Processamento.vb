@@ -44,7 +44,7 @@ Public Class frm_Aguarde_Processamento
         ' A form built with the parameterless constructor has no task, so this does nothing.
         If Me._funcaoExecutar IsNot Nothing Then
 
-            If Me._funcaoExecutar.Status <> TaskStatus.Running Then
+            If Me._funcaoExecutar.Status = TaskStatus.Created Then
 
                 ' Iniciar função a ser executada em paralelo...
                 '--------------------------------------------------
