@@ -75,31 +75,36 @@ Partial Public Class frm_Analise_Credito
                 sqlstring = "SELECT * FROM DBO.TBL_ANALISE_CREDITO_BENS WHERE (CD_ID = " & Me.lbl_IDBem.Text & ")"
 
                 rssql.Open(sqlstring, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockPessimistic)
-                sqlstring = String.Empty
-                ' If no row matches the id, nothing is written and the grid is still reloaded.
-                If rssql.RecordCount > 0 Then
-                    ' Both user columns are overwritten with the current user on every update.
-                    rssql.Fields("CD_USUARIO").Value = Codigo_Usuario
-                    rssql.Fields("CD_USUARIOAT").Value = Codigo_Usuario
-                    rssql.Fields("DS_ENDERECO").Value = txt_Endereco_Bem.Text
-                    rssql.Fields("VL_BEM").Value = CDbl(txt_Valor_Bem.Text)
-                    rssql.Fields("DS_TIPO").Value = cmb_Tipo_Bem.Text
-                    ' The update stamp comes from the server clock, not the client machine.
-                    rssql.Fields("DT_ATUALIZACAO").Value = Busca_DataHora_Servidor(4)
+                Try
+                    sqlstring = String.Empty
+                    ' If no row matches the id, nothing is written and the grid is still reloaded.
+                    If rssql.RecordCount > 0 Then
+                        ' Both user columns are overwritten with the current user on every update.
+                        rssql.Fields("CD_USUARIO").Value = Codigo_Usuario
+                        rssql.Fields("CD_USUARIOAT").Value = Codigo_Usuario
+                        rssql.Fields("DS_ENDERECO").Value = txt_Endereco_Bem.Text
+                        rssql.Fields("VL_BEM").Value = CDbl(txt_Valor_Bem.Text)
+                        rssql.Fields("DS_TIPO").Value = cmb_Tipo_Bem.Text
+                        ' The update stamp comes from the server clock, not the client machine.
+                        rssql.Fields("DT_ATUALIZACAO").Value = Busca_DataHora_Servidor(4)
 
-                    ' Blank optional fields keep their stored value instead of being cleared.
-                    If Trim(txt_Localidade.Text) <> "" Then rssql.Fields("DS_LOCALIDADE").Value = txt_Localidade.Text
-                    If Trim(txt_Observacoes.Text) <> "" Then rssql.Fields("DS_OBSERVACOES").Value = txt_Observacoes.Text
-                    If Trim(txt_NomePropriedade.Text) <> "" Then rssql.Fields("DS_NOME_PROPRIEDADE").Value = txt_NomePropriedade.Text
-                    If Trim(txt_Cidade.Text) <> "" Then
-                        rssql.Fields("CD_CIDADE").Value = txt_Cidade.Text
-                    Else
-                        ' A blank city is stored as "0".
-                        rssql.Fields("CD_CIDADE").Value = "0"
+                        ' Blank optional fields keep their stored value instead of being cleared.
+                        If Trim(txt_Localidade.Text) <> "" Then rssql.Fields("DS_LOCALIDADE").Value = txt_Localidade.Text
+                        If Trim(txt_Observacoes.Text) <> "" Then rssql.Fields("DS_OBSERVACOES").Value = txt_Observacoes.Text
+                        If Trim(txt_NomePropriedade.Text) <> "" Then rssql.Fields("DS_NOME_PROPRIEDADE").Value = txt_NomePropriedade.Text
+                        If Trim(txt_Cidade.Text) <> "" Then
+                            rssql.Fields("CD_CIDADE").Value = txt_Cidade.Text
+                        Else
+                            ' A blank city is stored as "0".
+                            rssql.Fields("CD_CIDADE").Value = "0"
+                        End If
+
+                        rssql.Update()
                     End If
-
-                    rssql.Update()
-                End If
+                Finally
+                    If rssql.State = ADODB.ObjectStateEnum.adStateOpen AndAlso rssql.EditMode <> ADODB.EditModeEnum.adEditNone Then rssql.CancelUpdate()
+                    Fechar_Recordset(rssql)
+                End Try
                 rssql = Nothing
             Else
 
@@ -168,18 +173,23 @@ Partial Public Class frm_Analise_Credito
                 sqlstring = "SELECT * FROM DBO.TBL_ANALISE_CREDITO_GARANTIA WHERE (CD_ID = " & Me.lbl_IDGarantia.Text & ")"
 
                 rssql.Open(sqlstring, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockPessimistic)
-                sqlstring = String.Empty
-                If rssql.RecordCount > 0 Then
-                    rssql.Fields("CD_USUARIO").Value = Codigo_Usuario
-                    rssql.Fields("CD_USUARIOAT").Value = Codigo_Usuario
-                    rssql.Fields("DS_GARANTIA").Value = txt_Garantia.Text
-                    rssql.Fields("VL_GARANTIA").Value = CDbl(txt_Garantia_Valor.Text)
-                    rssql.Fields("DS_TIPO").Value = cmb_Garantia_Tipo.Text
-                    rssql.Fields("DS_OBS").Value = txt_Garantia_OBS.Text
-                    ' Update stamp from the server clock.
-                    rssql.Fields("DT_ATUALIZACAO").Value = Busca_DataHora_Servidor(4)
-                    rssql.Update()
-                End If
+                Try
+                    sqlstring = String.Empty
+                    If rssql.RecordCount > 0 Then
+                        rssql.Fields("CD_USUARIO").Value = Codigo_Usuario
+                        rssql.Fields("CD_USUARIOAT").Value = Codigo_Usuario
+                        rssql.Fields("DS_GARANTIA").Value = txt_Garantia.Text
+                        rssql.Fields("VL_GARANTIA").Value = CDbl(txt_Garantia_Valor.Text)
+                        rssql.Fields("DS_TIPO").Value = cmb_Garantia_Tipo.Text
+                        rssql.Fields("DS_OBS").Value = txt_Garantia_OBS.Text
+                        ' Update stamp from the server clock.
+                        rssql.Fields("DT_ATUALIZACAO").Value = Busca_DataHora_Servidor(4)
+                        rssql.Update()
+                    End If
+                Finally
+                    If rssql.State = ADODB.ObjectStateEnum.adStateOpen AndAlso rssql.EditMode <> ADODB.EditModeEnum.adEditNone Then rssql.CancelUpdate()
+                    Fechar_Recordset(rssql)
+                End Try
                 rssql = Nothing
             Else
                 Executa_Comando_Parametros("INSERT INTO DBO.TBL_ANALISE_CREDITO_GARANTIA " +
@@ -242,18 +252,23 @@ Partial Public Class frm_Analise_Credito
                 sqlstring = "SELECT * FROM DBO.TBL_ANALISE_CREDITO_CONSULTAS WHERE (CD_ID = " & Me.lbl_IDConsulta.Text & ")"
 
                 rssql.Open(sqlstring, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockPessimistic)
-                sqlstring = String.Empty
-                If rssql.RecordCount > 0 Then
-                    rssql.Fields("CD_USUARIO").Value = Codigo_Usuario
-                    rssql.Fields("CD_USUARIOAT").Value = Codigo_Usuario
-                    ' The update path writes the box text as entered.
-                    rssql.Fields("DT_CONSULTA").Value = txt_DtConsulta.Text
-                    rssql.Fields("DS_RESULTADO").Value = txt_ResultadoConsulta.Text
-                    rssql.Fields("DS_OBS").Value = txt_OBSConsulta.Text
-                    rssql.Fields("DS_ORGAO").Value = cmb_OrgaoConsulta.Text
-                    rssql.Fields("DT_ATUALIZACAO").Value = Busca_DataHora_Servidor(4)
-                    rssql.Update()
-                End If
+                Try
+                    sqlstring = String.Empty
+                    If rssql.RecordCount > 0 Then
+                        rssql.Fields("CD_USUARIO").Value = Codigo_Usuario
+                        rssql.Fields("CD_USUARIOAT").Value = Codigo_Usuario
+                        ' The update path writes the box text as entered.
+                        rssql.Fields("DT_CONSULTA").Value = txt_DtConsulta.Text
+                        rssql.Fields("DS_RESULTADO").Value = txt_ResultadoConsulta.Text
+                        rssql.Fields("DS_OBS").Value = txt_OBSConsulta.Text
+                        rssql.Fields("DS_ORGAO").Value = cmb_OrgaoConsulta.Text
+                        rssql.Fields("DT_ATUALIZACAO").Value = Busca_DataHora_Servidor(4)
+                        rssql.Update()
+                    End If
+                Finally
+                    If rssql.State = ADODB.ObjectStateEnum.adStateOpen AndAlso rssql.EditMode <> ADODB.EditModeEnum.adEditNone Then rssql.CancelUpdate()
+                    Fechar_Recordset(rssql)
+                End Try
                 rssql = Nothing
             Else
                 Executa_Comando_Parametros("INSERT INTO DBO.TBL_ANALISE_CREDITO_CONSULTAS " +
