@@ -281,6 +281,8 @@ Public Class frm_Agenda_Compromissos_Itens
 
                     End If
 
+                    .Close()
+
                     Call Deleta_Dados("TBL_AGENDA_COMPROMISSOS", $"CD_COMPROMISSO = {lbl_Cod.Text}")
 
                 End With
@@ -459,7 +461,7 @@ Public Class frm_Agenda_Compromissos_Itens
             ' When opened from a client event, the screen closes right after saving. The
             ' unsaved-work prompt in FormClosing is not shown, because Localizar has just
             ' re-enabled btn_Editar.
-            If cdEvento > 0 Then Me.Close()
+            If cdEvento > 0 Then Me.Close() : Exit Sub
 
             ' Presses the New shortcut again so the user can go on entering items. SendKeys only
             ' queues the key, so Novo runs after this method has returned.
