@@ -460,7 +460,7 @@ Public Class frm_Agenda_Entidades
 
                 ' An end date earlier than the start date only flags the field. Focus is not held
                 ' here.
-                If CDate(txt_DtFinal.Text) < CDate(txt_DtInicial.Text) Then
+                If IsDate(txt_DtInicial.Text) AndAlso CDate(txt_DtFinal.Text) < CDate(txt_DtInicial.Text) Then
                     Provider_Erro(frm_Principal.ErrorProvider, txt_DtFinal, "A Data Final deve ser Maior que a Data Inicial.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                 Else
                     Provider_Erro(frm_Principal.ErrorProvider, txt_DtInicial, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
