@@ -449,6 +449,8 @@ Public Class frm_Agenda_Telefonica
                     txt_DescCampo = Me.ActiveControl.Text
                 End If
 
+                Call Procedures.Loading_Fim(False)
+
                 Call Controla_Botoes(4)
                 frm_Principal.st_Status.Text = "Pronto."
             End If
