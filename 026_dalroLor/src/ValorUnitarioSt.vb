@@ -123,6 +123,7 @@ Public Class ValorUnitarioSt
             lbl_valorUnitarioSt.Text = $"Valor Unitário: R$: {ToDecimal(_txt_ValorUnitario.Text, 0D)} + ICMS ST / IPI R$: {Format(valor, "#,####0.0000")} + Valor FCP ST: R$: {Format(_Valor_FCP_ST / quantidade, "#,##0.00")}"
         Else
         End If
+        Return lbl_valorUnitarioSt.Text
     End Function
 
     Private Function ObterValorUnitarioStPedido(codigoPedido As Integer, codigoProduto As Integer) As Decimal
@@ -139,7 +140,7 @@ Public Class ValorUnitarioSt
 
     Private Sub AtualizarValorUnitarioSt(CamposCalculo As CamposCalculoValorUnitarioSt, txtValorUnitario As TextBox, lblValorUnitarioSt As Label, ByRef ValidarValorUnitario As Action, ByRef txtValorUnitarioSt As TextBox, prFcpSt As Decimal, prFcp As Decimal, codigoNatureza As Integer, codigoProduto As Integer)
         ' Only a positive ST price is worked back. Otherwise the breakdown label is cleared.
-        If txtValorUnitarioSt.Text > 0 Then
+        If ToDecimal(txtValorUnitarioSt.Text, 0D) > 0 Then
             ' Multiplying by 100 undoes the setters' division, giving whole percentage points
             ' again: 18 assigned, 0.18 stored, 18 here.
             Dim ed_PrMargem_ST As Decimal = CamposCalculo.ed_PrMargem_ST * 100
