@@ -158,4 +158,28 @@ Public Class Importar_NFe_Tests
                      Relatorio.Split({vbNewLine}, StringSplitOptions.RemoveEmptyEntries).Where(Function(l) Not l.StartsWith("*")).Select(Function(l) Regex.Replace(l, " +", " ")).ToArray())
     End Sub
 
+    ''' <summary>
+    ''' An interstate sale's XML with two items, whose destination-state ICMS is 4.00 on a base of 100.00 and 8.00 on
+    ''' 200.00: once read, each item keeps its own values, not those of the last item.
+    ''' </summary>
+    <Fact>
+    Public Sub Leitura_do_xml_da_a_cada_item_o_seu_icms_da_uf_de_destino()
+        Dim Xml As String = Path.Combine(Path.GetTempPath(), "h71e_nfe_ufdest.xml")
+        File.WriteAllText(Xml, "<nfeProc xmlns=""http://www.portalfiscal.inf.br/nfe""><NFe><infNFe Id=""NFe43270112345678000195550010000000011000000010"">" &
+                               "<ide><nNF>1</nNF><serie>1</serie></ide><emit><CNPJ>12345678000195</CNPJ><xNome>FORNECEDOR TESTE</xNome></emit>" &
+                               "<dest><CPF>12345678909</CPF><xNome>CONSUMIDOR</xNome></dest>" &
+                               "<det nItem=""1""><prod><cProd>A1</cProd><xProd>TUBO</xProd></prod><imposto>" &
+                               "<ICMSUFDest><vBCUFDest>100.00</vBCUFDest><vICMSUFDest>4.00</vICMSUFDest></ICMSUFDest></imposto></det>" &
+                               "<det nItem=""2""><prod><cProd>B2</cProd><xProd>LUVA</xProd></prod><imposto>" &
+                               "<ICMSUFDest><vBCUFDest>200.00</vBCUFDest><vICMSUFDest>8.00</vICMSUFDest></ICMSUFDest></imposto></det>" &
+                               "<total><ICMSTot><vNF>300.00</vNF></ICMSTot></total></infNFe></NFe></nfeProc>")
+        Try
+            Dim Leitor As New _Importar_NFe.Importar_NFe
+            Leitor.Carregar_XML(Xml)
+            Assert.Equal({"100.00:4.00", "200.00:8.00"}, Leitor.Produtos_Lista.Select(Function(p) p.IcmsUfDest.vBCUFDest & ":" & p.IcmsUfDest.vICMSUFDest).ToArray())
+        Finally
+            File.Delete(Xml)
+        End Try
+    End Sub
+
 End Class
