@@ -175,4 +175,24 @@ Public Class Modulos_Tests
         Assert.Contains("Nome do Programa: frm_Ausente", Mensagens(0))
     End Sub
 
+    ''' <summary>
+    ''' User 9 comes after the screens were registered, so no screen has a row of his: opening a registered screen gives
+    ''' him its row, without rights (the access screens only update rows), and refuses him; the screen is not registered again.
+    ''' </summary>
+    <Fact>
+    Public Sub Tela_cadastrada_sem_linha_do_usuario_ganha_a_linha_sem_acesso()
+        Dim Aberta As String = "", Linhas As Integer = -1, Cadastros As Integer = -1
+        Dim Mensagens = No_Esquema(Permissoes & "; INSERT INTO TBL_USUARIOS VALUES (9)",
+            Sub()
+                Aberta = Abrir(9, "frm_Edicao", "Edição", 1)
+                Linhas = Contar("TBL_USUARIOS_PERMISSOES", "CD_CODUSUARIO = 9 AND CD_FORMULARIO = 1 AND X_ACESSO = 0")
+                Cadastros = Contar("TBL_FORMULARIOS", "DS_NOMEFORM = 'frm_Edicao'")
+            End Sub)
+
+        Assert.Equal("False;False;Edição - SOMENTE LEITURA", Aberta)
+        Assert.Equal(1, Linhas)
+        Assert.Equal(1, Cadastros)
+        Assert.Equal({"USUÁRIO SEM PERMISSÃO DE ACESSO A ESSE PROGRAMA."}, Mensagens.ToArray())
+    End Sub
+
 End Class
