@@ -263,7 +263,9 @@ Public Class frmMateriaisEcommerce
             ControlarBotoes(LOCALIZAR_REGISTRO)
         Else
             AdicionarRegistroNovo(codigoMaterial)
-            Localizar(codigoMaterial)
+            If LocalizarDadosPorTag(Controls, "TBL_MATERIAIS_ECOMMERCE", sqlLocalizar.ToString) Then
+                Localizar(codigoMaterial)
+            End If
         End If
 
     End Sub
