@@ -52,6 +52,7 @@ Partial Public Class frmOrdemServicoPraticagemManobras
             If Not LocalizarDadosPorTag(gpxCabecalho.Controls, "TBL_ORDEM_SERVICO", sqlBusca) Then
                 MsgBox("Não existem manobras informadas", MsgBoxStyle.Exclamation, "Atenção")
                 Me.Close()
+                Exit Sub
             End If
             ' Only the statuses "2" and "7" set ordemFaturada. The test is on text, so " 2" or
             ' "02" do not match.
