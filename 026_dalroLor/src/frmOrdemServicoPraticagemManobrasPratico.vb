@@ -218,9 +218,9 @@ Public Class frmOrdemServicoPraticagemManobrasPratico
     End Sub
 
     Private Sub txtPratico_Validating(sender As Object, e As EventArgs) Handles txtPratico.Validating
-        ' Looks for the typed code in every cell of every grid row. It runs only for a new row, so
-        ' an edited row is not flagged against its own code.
-        If (From row As DataGridViewRow In dgvDetalhamento.Rows From cell As DataGridViewCell In row.Cells Select cell).Where(Function(cell) CStr(cell.FormattedValue) = txtPratico.Text).ToArray.Length > 0 And txtItem.Text = "" Then
+        ' Looks for the typed code in the pilot code column of every grid row. It runs only for a
+        ' new row, so an edited row is not flagged against its own code.
+        If (From row As DataGridViewRow In dgvDetalhamento.Rows Select row.Cells("CD_PRATICAGEM_PRATICO")).Where(Function(cell) CStr(cell.FormattedValue) = txtPratico.Text).ToArray.Length > 0 And txtItem.Text = "" Then
             Provider_Erro(frm_Principal.ErrorProvider, txtPratico, String.Format("O prático de código {0} já esta cadastrado para este serviço ou não existe", txtPratico.Text), ErrorIconAlignment.MiddleLeft)
         Else
             If FuncoesPraticagem.BuscaNomePesquisaSecundaria(txtPratico.Text, "TBL_PRATICAGEM_PRATICO", lblPratico, txtPratico, "DS_PRATICAGEM_PRATICO", "CD_PRATICAGEM_PRATICO", , True) Then
@@ -354,6 +354,10 @@ Public Class frmOrdemServicoPraticagemManobrasPratico
         ' the item number is set at 912.
         If FuncoesPraticagem.GravarDadosPorTagFiltro(Me.Controls, "TBL_ORDEM_SERVICO_PRATICAGEM_MANOBRAS_PRATICO", $"CD_ITEM_ORDEM = {txtItemOrdem.Text} and CD_ORDEM = {txtLancamento.Text} and CD_ITEM = {txtItem.Text}", "") Then
             Me.estado = "NORMAL"
+            If codigoIdAtual = 0 Then
+                ReDim Vetor_Dados_Anterior(0)
+                codigoIdAtual = retornarValorConsulta(String.Format("Select CD_ID from TBL_ORDEM_SERVICO_PRATICAGEM_MANOBRAS_PRATICO where CD_ORDEM = {0} and CD_ITEM_ORDEM = {1} and CD_ITEM = {2}", txtLancamento.Text, txtItemOrdem.Text, txtItem.Text), 0)
+            End If
             Me.ControlarBotoes(LOCALIZAR_REGISTRO)
             Call PesquisarDadosGrid()
             Return True
@@ -364,7 +368,7 @@ Public Class frmOrdemServicoPraticagemManobrasPratico
 
     Private Sub Alterar()
 
-        If btnEditar.Enabled Or Not ordemFaturada Then
+        If btnEditar.Enabled And Not ordemFaturada Then
             estado = "EDITANDO"
 
             Me.ControlarBotoes(ALTERAR_REGISTRO)
@@ -376,7 +380,7 @@ Public Class frmOrdemServicoPraticagemManobrasPratico
     Private Sub Excluir()
         Dim Resultado As Integer
 
-        If btnExcluir.Enabled And Not txtItem.Enabled Then
+        If btnExcluir.Enabled And txtItem.Text <> "" Then
             frm_Principal.st_Status.Text = "Aguarde... Excluíndo Dados."
 
             estado = "EXCLUINDO"
@@ -609,14 +613,14 @@ Public Class frmOrdemServicoPraticagemManobrasPratico
 
             frm_Principal.st_Status.Text = "Pronto."
 
-            If bind.Count = 0 Then Return False
-
             ' Same dot-to-comma swap as in txtParticipacao_Validating, so the total shows with a
             ' comma decimal.
             txtTotalParticipacao.Text = retornarValorConsulta(String.Format("select SUM(PR_PARTICIPACAO) from TBL_ORDEM_SERVICO_PRATICAGEM_MANOBRAS_PRATICO where CD_ORDEM = {0} and CD_ITEM_ORDEM = {1}", txtLancamento.Text, txtItemOrdem.Text), "0,00").Replace(".", ",")
 
             ' Number of pilots listed, taken from the bound rows.
             txtTotalQuantidade.Text = bind.Count
+
+            If bind.Count = 0 Then Return False
 
             Return True
 
