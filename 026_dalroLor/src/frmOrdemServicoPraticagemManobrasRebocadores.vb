@@ -273,9 +273,11 @@ Public Class frmOrdemServicoPraticagemManobrasRebocadores
                         where CD_ORDEM = {0} and CD_ITEM_ORDEM = {1} and CD_ITEM = {2}", txtLancamento.Text, txtItemOrdem.Text, codigoItem)
         If LocalizarDadosPorTag(Me.Controls, "TBL_ORDEM_SERVICO_PRATICAGEM_MANOBRAS_REBOCADOR", sComandoLocalizar) Then
 
-            Call ControlarBotoes(LOCALIZAR_REGISTRO)
             ' Se o registro for criado antes da inclusão desse formulário, é melhor pesquisar novamente e caso não encontre o registro no banco de dados => erro lançado ao entrar nesse formulário
-            codigoIdAtual = retornarValorConsulta(Of Integer)($"Select CD_ID from TBL_ORDEM_SERVICO_PRATICAGEM_MANOBRAS_REBOCADOR where CD_ORDEM = {txtLancamento.Text} and CD_ITEM_ORDEM = {txtItemOrdem.Text} and CD_ITEM = {codigoItem}", 0, False)
+            Dim codigoIdLocalizado As Integer = retornarValorConsulta(Of Integer)($"Select CD_ID from TBL_ORDEM_SERVICO_PRATICAGEM_MANOBRAS_REBOCADOR where CD_ORDEM = {txtLancamento.Text} and CD_ITEM_ORDEM = {txtItemOrdem.Text} and CD_ITEM = {codigoItem}", 0, False)
+            If codigoIdLocalizado <> codigoIdAtual Then Vetor_Dados_Anterior = New String(0) {}
+            codigoIdAtual = codigoIdLocalizado
+            Call ControlarBotoes(LOCALIZAR_REGISTRO)
         Else
             ' No line with this item number was found. The code box is cleared and the screen
             ' switches to a new entry.
@@ -371,7 +373,7 @@ Public Class frmOrdemServicoPraticagemManobrasRebocadores
 
     Private Sub Excluir()
 
-        If btnExcluir.Enabled = True And txtItem.Enabled = False Then
+        If btnExcluir.Enabled = True And IsNumeric(txtItem.Text) Then
 
             frm_Principal.st_Status.Text = "Aguarde... Excluíndo Dados."
 
@@ -619,6 +621,7 @@ Public Class frmOrdemServicoPraticagemManobrasRebocadores
             frm_Principal.st_Status.Text = "Pronto."
 
             If bdsDados.Count = 0 Then
+                txtTotalQuantidade.Text = 0
                 Return False
             End If
 
