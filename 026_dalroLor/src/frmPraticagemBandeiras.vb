@@ -108,7 +108,7 @@ Public Class frmPraticagemBandeiras
     End Sub
 
     Private Sub btnInformacao_Click(sender As Object, e As EventArgs) Handles btnInformacao.Click
-        Call Informacao_Tabelas(Me, "TBL_PRATICAGEM_BANDEIRAS", "")
+        Call Informacao_Tabelas(Me, "TBL_PRATICAGEM_BANDEIRA", "")
     End Sub
 
     Private Sub btnPesquisar_Click(sender As Object, e As EventArgs) Handles btnPesquisar.Click
@@ -185,6 +185,7 @@ Public Class frmPraticagemBandeiras
                                 "TBL_PRATICAGEM_BANDEIRA",
                                 "CD_PRATICAGEM_BANDEIRA",
                                 codigoBandeira) Then
+            ReDim Vetor_Dados_Anterior(0)
             Call ControlarBotoes(LOCALIZAR_REGISTRO)
             ' Set after ControlarBotoes so the snapshot and history step see the newly loaded
             ' screen.
@@ -393,9 +394,11 @@ Public Class frmPraticagemBandeiras
 
         If salvar Then
             ChamarFormularioPesquisa()
-            ' Codigo_Pesquisado is reset to 0 before the dialog opens, so this receives 0 unless
-            ' the dialog stores a picked code.
-            Localizar(Codigo_Pesquisado)
+            ' Codigo_Pesquisado is reset to 0 before the dialog opens, so it stays 0 unless the
+            ' dialog stores a picked code; closing without a pick keeps the record shown.
+            If Codigo_Pesquisado <> 0 Then
+                Localizar(Codigo_Pesquisado)
+            End If
         End If
     End Sub
 
@@ -456,9 +459,9 @@ Public Class frmPraticagemBandeiras
 
                         frm_Principal.ErrorProvider.Clear()
 
-                        ' The screen is snapshotted on every locate or save. When a prior snapshot
-                        ' exists, both are handed to Grava_Vetor_Dados_Tela for the change
-                        ' history.
+                        ' The screen is snapshotted on every locate or save. Localizar empties the
+                        ' prior snapshot first, so only a save hands both to Grava_Vetor_Dados_Tela
+                        ' for the change history.
                         Vetor_Dados_Atual = Carrega_Vetor_Dados_Tela(Me)
 
                         If Vetor_Dados_Anterior.Length > 1 Then
