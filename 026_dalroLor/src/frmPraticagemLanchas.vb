@@ -28,7 +28,8 @@ Public Class frmPraticagemLanchas
     'Declarar os vetores que irão receber os dados..
     Dim Vetor_Dados_Atual(0) As String
     ''' <summary>
-    ''' Only mode 3 of ControlarBotoes replaces this snapshot; modes 1 and 2 leave it as it was.
+    ''' Mode 3 of ControlarBotoes replaces this snapshot; mode 1 and Localizar empty it, and mode 2
+    ''' leaves it as it was.
     ''' </summary>
     Dim Vetor_Dados_Anterior(0) As String
 
@@ -561,6 +562,7 @@ Public Class frmPraticagemLanchas
         If FuncoesPraticagem.LocalizarDadosPorTag(Controls, "TBL_PRATICAGEM_LANCHA", "CD_PRATICAGEM_LANCHA", codigoLancha) Then
 
             ' View mode comes first; it also takes the snapshot used for the change log.
+            ReDim Vetor_Dados_Anterior(0)
             ControlarBotoes(3)
 
             ' Buscar o nome do almoxarifado...
@@ -885,6 +887,7 @@ Public Class frmPraticagemLanchas
             Codigo_Pesquisado = 0
 
             ChamarFormularioPesquisa()
+            Variaveis.SelecionouRegistroPesquisa = False
 
             Localizar(Codigo_Pesquisado)
         End If
@@ -928,6 +931,7 @@ Public Class frmPraticagemLanchas
                     Case ADICIONAR_REGISTRO
                         Habilita_Campo(IIf(_tbPermissoes.Fields("X_INCLUIR").Value, 1, 2), Me)
                         FuncoesPraticagem.InicializaCamposPorTag(Controls)
+                        ReDim Vetor_Dados_Anterior(0)
 
                         btnCancelar.Enabled = True
                         btnEditar.Enabled = False
@@ -973,9 +977,9 @@ Public Class frmPraticagemLanchas
                         'Gravar Log de Alterações do Registro...
                         If Vetor_Dados_Anterior.Length > 1 Then
                             ' The arrays start with one element, so the first record shown after
-                            ' the form opens writes no log. From then on every entry into mode 3
-                            ' compares the screen with the snapshot taken at the previous mode 3
-                            ' entry. That includes the entry after a successful Gravar. For
+                            ' the form opens writes no log. Localizar and mode 1 also empty it, so
+                            ' only an entry after a successful Gravar of a shown record compares
+                            ' the screen with the snapshot taken at its previous mode 3 entry. For
                             ' example: load a record (snapshot A), edit it and save, and the log
                             ' receives the difference between the saved screen and A.
                             Grava_Vetor_Dados_Tela(Me, "TBL_PRATICAGEM_LANCHA", txtItem.Text, Vetor_Dados_Atual, Vetor_Dados_Anterior)
