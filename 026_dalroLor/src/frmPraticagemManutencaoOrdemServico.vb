@@ -343,7 +343,9 @@ Public Class frmPraticagemManutencaoOrdemServico
                Not _tbPermissoes.Fields("X_ALTERAR").Value Then
                 Me.btnSalvar.Enabled = False
                 Me.btnEditar.Enabled = False
-                ControlarBotoes(LOCALIZAR_REGISTRO)
+                Call DesabilitarControles(pnlitem.Controls, False)
+                btnCancelar.Enabled = False
+                frm_Principal.st_Status.Text = "Pronto."
                 Exit Sub
             End If
 
@@ -451,9 +453,9 @@ Public Class frmPraticagemManutencaoOrdemServico
         If txtValorUnitario.Text = "" Or txtQuantidade.Text = "" Then
             txtValorTotal.Text = "0,00"
         Else
-            ' The quantity is taken as a whole number and the unit value as a Decimal. The decimal
+            ' The quantity and the unit value are both taken as Decimals. The decimal
             ' point is then shown as a comma, e.g. 12.50 × 3 = 37.50 is displayed as 37,50.
-            txtValorTotal.Text = (Funcoes.ToDecimal(txtValorUnitario.Text, Decimal.Zero) * Funcoes.ToInteger(txtQuantidade.Text, 0)).ToString.Replace(".", ",")
+            txtValorTotal.Text = (Funcoes.ToDecimal(txtValorUnitario.Text, Decimal.Zero) * Funcoes.ToDecimal(txtQuantidade.Text, Decimal.Zero)).ToString.Replace(".", ",")
         End If
     End Sub
 
