@@ -397,7 +397,7 @@ Public Class frmTabelaPrecosPraticagemManobra
         If Not IsNumeric(Me.txtValor.Text) Then Provider_Erro(frm_Principal.ErrorProvider, txtValor, "É necessário informar o valor.", ErrorIconAlignment.MiddleLeft)
         If Not IsNumeric(Me.txtTipoNavio.Text) Then Provider_Erro(frm_Principal.ErrorProvider, txtTipoNavio, "É necessário informar o tipo do navio.", ErrorIconAlignment.MiddleLeft)
 
-        If Funcoes.ToDecimal(txtGRTFinal.Text, 0D) < Funcoes.ToDecimal(txtGRTInicial.Text, 0D) Then Provider_Erro(frm_Principal.ErrorProvider, txtGRTFinal, "GRT final deve ser maior que o inicial!", ErrorIconAlignment.MiddleLeft) Else Provider_Erro(frm_Principal.ErrorProvider, txtGRTFinal, "", ErrorIconAlignment.MiddleLeft)
+        If Funcoes.ToDecimal(txtGRTFinal.Text, 0D) < Funcoes.ToDecimal(txtGRTInicial.Text, 0D) Then Provider_Erro(frm_Principal.ErrorProvider, txtGRTFinal, "GRT final deve ser maior que o inicial!", ErrorIconAlignment.MiddleLeft) Else If IsNumeric(Me.txtGRTFinal.Text) Then Provider_Erro(frm_Principal.ErrorProvider, txtGRTFinal, "", ErrorIconAlignment.MiddleLeft)
 
         frm_Principal.st_Status.Text = "Pronto."
 
@@ -423,7 +423,7 @@ Public Class frmTabelaPrecosPraticagemManobra
                     If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then
 
                         'Se salvar registro na retorna True impede de alterar
-                        Call Gravar()
+                        If Not Gravar() Then Exit Sub
                     End If
                 End If
             End If
@@ -458,7 +458,7 @@ Public Class frmTabelaPrecosPraticagemManobra
                 btnEditar.Enabled = False
                 btnExcluir.Enabled = False
 
-                ControlarBotoes(LOCALIZAR_REGISTRO)
+                Call DesabilitarControles(Me.pnlItem.Controls, False)
                 GoTo final
             End If
 
