@@ -15,6 +15,7 @@ Public Class frmArmamento
     ''' </summary>
     Private _vetorDadosAtual(0) As String
     Private _vetorDadosAnterior(0) As String
+    Private _codigoVetorAnterior As String = ""
 
     Private _estoqueRepositorio As EstoqueRepositorio = New EstoqueRepositorio(RepositorioBaseEmpresarial.ObterInstancia)
 
@@ -320,7 +321,7 @@ Public Class frmArmamento
 
     Private Sub txtCodigo_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtCodigo.Validating
         ' An empty code, or one equal to the record already on screen, triggers no lookup.
-        If txtCodigo.Text <> "" AndAlso Not (txtCodigo.Text = _codigoAtual) Then
+        If txtCodigo.Text <> "" AndAlso Not (txtCodigo.Text = _codigoAtual.ToString()) Then
             Localizar(txtCodigo.Text)
         End If
     End Sub
@@ -940,18 +941,19 @@ Public Class frmArmamento
                     frm_Principal.ErrorProvider.Clear()
 
                     ' Snapshot of the screen taken whenever a record is shown. When an earlier
-                    ' snapshot exists, the two are compared and the differences are written to the
-                    ' change history of TBL_ARMAMENTO.
+                    ' snapshot of the same record exists, the two are compared and the differences
+                    ' are written to the change history of TBL_ARMAMENTO.
                     _vetorDadosAtual = Carrega_Vetor_Dados_Tela(Me)
 
                     ' Both vectors start with one element, so the first record located after the
-                    ' form opens only takes a snapshot and logs nothing. After that, every locate
-                    ' compares against the previous snapshot.
-                    If _vetorDadosAnterior.Length > 1 Then
+                    ' form opens only takes a snapshot and logs nothing. After that, a locate
+                    ' compares against the previous snapshot when it belongs to the same record.
+                    If _vetorDadosAnterior.Length > 1 AndAlso _codigoVetorAnterior = txtCodigo.Text Then
                         Grava_Vetor_Dados_Tela(Me, "TBL_ARMAMENTO", txtCodigo.Text, _vetorDadosAtual, _vetorDadosAnterior)
                     End If
 
                     _vetorDadosAnterior = _vetorDadosAtual
+                    _codigoVetorAnterior = txtCodigo.Text
 
             End Select
 
