@@ -52,6 +52,8 @@ Public Class frmArmamentoNumeroSerie
                 If codigoRegistro > 0 Then
                     Localizar(codigoRegistro)
                     ControlarBotoes(_localizarRegistro)
+                    ' Here _codigoProduto held the row's code; the product is the row's own.
+                    If IsNumeric(txMaterial.Text) Then codigoMaterial = txMaterial.Text
                 End If
             End If
 
@@ -136,9 +138,10 @@ Public Class frmArmamentoNumeroSerie
             Case Keys.Escape
                 ' These arguments are local, so setting Cancel in the handler has no effect. The
                 ' MdiFormClosing reason makes the handler dispose the form once the prompt is
-                ' answered.
+                ' answered. Dispose raises no FormClosed, so its cleanup runs here.
                 Dim frmFecha = New FormClosingEventArgs(CloseReason.MdiFormClosing, True)
                 frmArmamentoNumeroSerie_FormClosing(Me, frmFecha)
+                If Me.IsDisposed Then LiberarRecursos()
         End Select
     End Sub
 
@@ -200,11 +203,13 @@ Public Class frmArmamentoNumeroSerie
         If Not btnSalvar.Enabled Then
             Return False
         Else
-            ' Any existing row with the same product and serial blocks the save. Quotes in the
-            ' serial are doubled to stay inside the SQL literal. txMaterial.Text goes in unquoted,
-            ' so it must hold a number.
-            If LocalizarDadosPorTag(Me.Controls, "TBL_MATERIAIS_ARMAMENTOS_NUMEROS_SERIE_CADASTRADOS", "SELECT * FROM TBL_MATERIAIS_ARMAMENTOS_NUMEROS_SERIE_CADASTRADOS WHERE CD_MATERIAL = " &
-                                                                                                      txMaterial.Text & " AND NR_SERIE = '" & txtNumeroSerie.Text.Replace("'", "''") & "'") Then
+            ' Any other existing row with the same product and serial blocks the save. The row is
+            ' only looked for, not loaded, so the screen keeps what was typed.
+            Dim duplicado As ADODB.Recordset = Executar_Consulta("SELECT CD_CODIGO FROM TBL_MATERIAIS_ARMAMENTOS_NUMEROS_SERIE_CADASTRADOS WHERE CD_MATERIAL = ? AND NR_SERIE = ? AND CD_CODIGO <> ?",
+                                                                 CLng(Val(txMaterial.Text)), txtNumeroSerie.Text, CLng(Val(txtCodigo.Text)))
+            Dim existe As Boolean = Not duplicado.EOF
+            Fechar_Recordset(duplicado)
+            If existe Then
                 MessageBox.Show("O Número de Série: " & txtNumeroSerie.Text & ", " & vbCrLf & " já está informado para este Armamento!" _
                                  , "Cancelando operação!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Return False
@@ -317,6 +322,9 @@ Public Class frmArmamentoNumeroSerie
                                              AndAlso CType(_tbPermissoes.Fields.Item("X_EXCLUIR").Value, Boolean)
                         btnSalvar.Enabled = CType(_tbPermissoes.Fields.Item("X_INCLUIR").Value, Boolean)
                         InicializaCamposPorTag(Me.Controls)
+                        ' The entry stays on the product the form was opened for.
+                        txMaterial.Enabled = False
+                        txMaterial.Text = codigoMaterial
                         frm_Principal.ErrorProvider.Clear()
                         txtNumeroSerie.Focus()
                     Case _alterarRegistro '2
