@@ -133,8 +133,6 @@ Public Class frmCalibreArmamentos
     Private Sub btnNovo_Click(sender As Object, e As EventArgs) Handles btnNovo.Click
 
         Novo(True)
-        ' Novo clears the fields, so the default is set again afterward.
-        cmb_ValidaCalibre.SelectedIndex = 1
 
     End Sub
 
@@ -185,7 +183,7 @@ Public Class frmCalibreArmamentos
         ' History exists only for a saved record, which always has a numeric code.
         If IsNumeric(txtCodigo.Text) Then
 
-            frm_Nome = "TBL_CALIBRE_ARMAMENTOS"
+            frm_Nome = "TBL_CALIBRES_ARMAMENTOS"
             Codigo_Pesquisado = txtCodigo.Text
             Call Centra_Pesquisa(frm_PesqLog_Alteracoes, "", False, False)
 
@@ -198,9 +196,11 @@ Public Class frmCalibreArmamentos
         If e.KeyCode = Keys.Escape Then
 
             ' Escape reuses the closing prompt. No real Close is in progress, so MdiFormClosing is
-            ' passed to make the Dispose calls inside that prompt actually close the form.
+            ' passed to make the Dispose calls inside that prompt actually close the form. Dispose
+            ' raises no FormClosed, so its cleanup runs here.
             Dim closingArg As New FormClosingEventArgs(CloseReason.MdiFormClosing, True)
             frmCalibreArmamentos_FormClosing(Me, closingArg)
+            If Me.IsDisposed Then LiberarRecursos()
 
         End If
 
@@ -209,7 +209,7 @@ Public Class frmCalibreArmamentos
     Private Sub txtCodigo_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtCodigo.Validating
 
         ' The record is reloaded only when the typed code differs from the one already on screen.
-        If txtCodigo.Text <> "" AndAlso Not (txtCodigo.Text = codigoAtual) Then
+        If txtCodigo.Text <> "" AndAlso Not (txtCodigo.Text = CStr(codigoAtual)) Then
 
             Localizar(txtCodigo.Text)
 
@@ -470,6 +470,9 @@ Public Class frmCalibreArmamentos
 
         Call ControlarBotoes(ADICIONAR_REGISTRO)
 
+        ' The fields were just cleared, so the caliber flag goes back to its default.
+        cmb_ValidaCalibre.SelectedIndex = 1
+
         ' After a reset, a new code typed in the box no longer matches the previous record and is
         ' looked up.
         codigoAtual = 0
@@ -609,7 +612,7 @@ Public Class frmCalibreArmamentos
                         ' Changes are logged only from the second record loaded onward. The arrays
                         ' start with one element, so the first load only stores a snapshot of the
                         ' screen. Each later load compares the new snapshot with the previous one.
-                        If Vetor_Dados_Anterior.Length > 1 Then Grava_Vetor_Dados_Tela(Me, "TBL_PRATICAGEM_BANDEIRAS", txtCodigo.Text, Vetor_Dados_Atual, Vetor_Dados_Anterior)
+                        If Vetor_Dados_Anterior.Length > 1 Then Grava_Vetor_Dados_Tela(Me, "TBL_CALIBRES_ARMAMENTOS", txtCodigo.Text, Vetor_Dados_Atual, Vetor_Dados_Anterior)
                         Vetor_Dados_Anterior = Vetor_Dados_Atual
 
 
@@ -667,6 +670,7 @@ Public Class frmCalibreArmamentos
         frmPesquisa = New frmPesquisaPadraoPraticagem(pesquisaPadrao, 0)
 
         frmPesquisa.ShowDialog()
+        frmPesquisa.Dispose()
 
     End Function
 
