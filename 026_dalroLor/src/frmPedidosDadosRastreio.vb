@@ -152,9 +152,11 @@ Public Class frmPedidosDadosRastreio
     Private Sub bar_Menu_PreviewKeyDown(sender As Object, e As PreviewKeyDownEventArgs) Handles bar_Menu.PreviewKeyDown
         If e.KeyCode = Keys.Escape Then
             ' Escape reuses the closing prompt with the MdiFormClosing reason, so Yes or No
-            ' disposes the form. Cancel on this local object is never read afterwards.
+            ' disposes the form. Cancel on this local object is never read afterwards. Dispose
+            ' raises no FormClosed, so its cleanup runs here.
             Dim objetoFormFechando As FormClosingEventArgs = New FormClosingEventArgs(CloseReason.MdiFormClosing, True)
             Evento_FormClosing(Me, objetoFormFechando)
+            If Me.IsDisposed Then LiberarRecursos()
         End If
     End Sub
 
