@@ -498,6 +498,7 @@ Public Class frmRegistroArmamento
         'Imagens
         img_FotoRegistro.Image = Nothing
         img_Identificacao.Image = Nothing
+        img_Identificacao_Secundario.Image = Nothing
 
         txt_DataBaixaArmamento.Text = Nothing
         txt_DataValidadeRegistro.Text = Nothing
@@ -721,10 +722,11 @@ Public Class frmRegistroArmamento
                 Exit Sub
             End If
 
-            ' Image.FromFile keeps the file open while that Image object is alive; the displayed
-            ' image is then replaced by a scaled copy.
-            campo.Image = Image.FromFile(caminho)
-            campo.Image = ObterEscalaImagem(campo.Image)
+            ' Image.FromFile keeps the file open while that Image object is alive, so it is
+            ' released once the scaled copy shown is made.
+            Dim original As Image = Image.FromFile(caminho)
+            campo.Image = ObterEscalaImagem(original)
+            original.Dispose()
 
 
         Catch ex As Exception
@@ -759,6 +761,8 @@ Public Class frmRegistroArmamento
         ' The source is stretched to one pixel past the target on each axis, so the last row and
         ' column of the new bitmap are painted as well.
         graf.DrawImage(bmp, 0, 0, redu.Width + 1, redu.Height + 1)
+        graf.Dispose()
+        bmp.Dispose()
         Return redu
     End Function
 
@@ -812,7 +816,7 @@ Public Class frmRegistroArmamento
 
     Private Sub txtSerie_Validating(sender As Object, e As CancelEventArgs) Handles txt_Serie.Validating
         If (txt_Serie.Text <> _numeroSerieOriginal) Then
-            If (txt_Serie.Text <> "") Then
+            If (txt_Serie.Text <> "" AndAlso IsNumeric(txt_Produto.Text)) Then
                 ' The serial is checked only when it differs from the value loaded with the
                 ' record. An empty or unknown serial is blanked and flagged.
                 Dim result As Object = _buscarDadosRegistroArmamento.BuscarNumeroSerie(CInt(txt_Produto.Text), txt_Serie.Text, lbl_Cliente.Text)
@@ -910,7 +914,7 @@ Public Class frmRegistroArmamento
                 btnNotaFiscal_Click(sender, e)
             End If
 
-            Call Gravar()
+            If e.KeyCode = Keys.Enter Then Call Gravar()
         Catch ex As Exception
             Call Trata_Erros(ex.Message & ControlChars.NewLine _
                                        & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name)
