@@ -14,8 +14,8 @@ Public Class frmTipoArmamento
     Private codigoAtual = 0
     ''' <summary>
     ''' Both arrays start with one element. The history check further down writes only when the
-    ''' previous snapshot has more than one element, so the first record loaded after opening writes
-    ''' no history and only becomes the baseline.
+    ''' previous snapshot has more than one element and is of the record on screen (codigoAtual), so
+    ''' the first record loaded after opening writes no history and only becomes the baseline.
     ''' </summary>
     Private Vetor_Dados_Atual(0), Vetor_Dados_Anterior(0) As String
 
@@ -193,7 +193,7 @@ Public Class frmTipoArmamento
 
     Private Sub Pesquisar()
         Dim continuar As Boolean = True
-        If txtCodigo.Text <> "" AndAlso Not btnEditar.Enabled Then
+        If txtCodigo.Text <> "" AndAlso Not btnEditar.Enabled AndAlso btnSalvar.Enabled Then
             If MsgBox("Salvar Registro?", vbQuestion + vbYesNo + vbDefaultButton2, My.Application.Info.Title) = vbYes Then
                 continuar = Gravar()
             End If
@@ -201,10 +201,12 @@ Public Class frmTipoArmamento
 
         If continuar Then
             Variaveis.frm_Nome = Me.Name
-            ' This stays 0 unless the search form sets it, and Localizar is then called with "0".
+            ' This stays 0 unless the search form sets it, and Localizar is then skipped.
             Variaveis.Codigo_Pesquisado = 0
             ChamarFormularioPesquisa()
-            Localizar(CStr(Variaveis.Codigo_Pesquisado))
+            If Variaveis.Codigo_Pesquisado <> 0 Then
+                Localizar(CStr(Variaveis.Codigo_Pesquisado))
+            End If
         End If
     End Sub
 
@@ -217,6 +219,7 @@ Public Class frmTipoArmamento
         ' in the search query.
         If GravarDadosPorTag(Me.Controls, "TBL_TIPO_ARMAMENTO", "CD_CODIGO", txtCodigo.Text) Then
             ControlarBotoes(LOCALIZAR_REGISTRO)
+            codigoAtual = txtCodigo.Text
             Return True
         Else
             Return False
@@ -299,7 +302,7 @@ Public Class frmTipoArmamento
                         ' swapping these steps would compare a snapshot with itself.
                         Vetor_Dados_Atual = Procedures.Carrega_Vetor_Dados_Tela(Me)
 
-                        If Vetor_Dados_Anterior.Length > 1 Then
+                        If Vetor_Dados_Anterior.Length > 1 AndAlso CStr(codigoAtual) = txtCodigo.Text Then
                             Call Procedures.Grava_Vetor_Dados_Tela(Me, "TBL_TIPO_ARMAMENTO", txtCodigo.Text, Vetor_Dados_Atual, Vetor_Dados_Anterior)
                         End If
 
@@ -334,6 +337,7 @@ Public Class frmTipoArmamento
 
         Dim pesquisa As New frmPesquisaPadraoPraticagem(parametrosPesquisa, 0)
         pesquisa.ShowDialog()
+        pesquisa.Dispose()
     End Function
 
     Private Function ObterConsultaTelaPesquisa() As String
