@@ -456,7 +456,7 @@ Public Class frmTabelaContabilProduto
     End Sub
 
     Private Sub btnInformacao_Click(sender As Object, e As EventArgs) Handles btnInformacao.Click
-        Call Informacao_Tabelas(Me, "TBL_TIPO_DOCUMENTOS", "")
+        Call Informacao_Tabelas(Me, "TBL_TIPO_DOCUMENTO_TABELA_CONTABIL_PRODUTO", "")
     End Sub
 
     Private Sub frmTabelaContabilProduto_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
