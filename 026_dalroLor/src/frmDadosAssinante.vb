@@ -319,7 +319,7 @@ Public Class frmDadosAssinante
             Select Case KeyCode
                 Case Cd_Editar : Alterar()
                 Case Cd_Excluir : Excluir()
-                Case Cd_InfoTab : Informacao_Tabelas(Me, "TBL_CLIENTE_DADOS_ASSINANTE", "")
+                Case Cd_InfoTab : Informacao_Tabelas(Me, "TBL_ENTIDADE_DADOS_ASSINANTE", "")
                 Case Cd_Novo : Novo(True)
                 Case Cd_Pesquisar : Pesquisar()
                 Case Cd_Sair : Me.Close()
@@ -341,6 +341,8 @@ Public Class frmDadosAssinante
             ' Add mode unlocks the fields and enables Save, then Novo and Excluir are forced off.
             ' If the reload below finds nothing, the form stays in this state.
             ControlarBotoes(ADICIONAR_REGISTRO)
+            DataCadastro = Nothing
+            DataAtualizacao = Nothing
             btnNovo.Enabled = False
             btnExcluir.Enabled = False
 
@@ -586,8 +588,8 @@ Public Class frmDadosAssinante
                         gbPrincipal.Enabled = False
                         frm_Principal.ErrorProvider.Clear()
                     Case LIBERA_EDICAO
-                        btnEditar.Enabled = True
-                        btnExcluir.Enabled = True
+                        btnEditar.Enabled = _tbPermissoes.Fields("X_ALTERAR").Value
+                        btnExcluir.Enabled = _tbPermissoes.Fields("X_EXCLUIR").Value
                         btnNovo.Enabled = False
                         btnSalvar.Enabled = False
                         gbPrincipal.Enabled = False
