@@ -178,6 +178,7 @@ Public Class frmDetalhamentoClassificacoes
                 Me.Close()
             Case Cd_Salvar
                 Call Gravar()
+                Call CarregarGrid()
 
         End Select
 
@@ -254,9 +255,9 @@ Public Class frmDetalhamentoClassificacoes
             End If
         End If
 
-        Call ControlarBotoes(1)
-
         codigoAtual = 0
+
+        Call ControlarBotoes(1)
 
         frm_Principal.st_Status.Text = "Pronto."
 
