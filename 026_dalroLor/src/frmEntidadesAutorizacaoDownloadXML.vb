@@ -110,9 +110,9 @@ Public Class frmEntidadesAutorizacaoDownloadXML
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_Entidade, "Campo Razão Social é Obrigatório.", ErrorIconAlignment.MiddleLeft)
             End If
 
-            If IsNumeric(txt_NrCNPJ.Text) Then
+            If IsNumeric(ValidarCaracteresCPFCNPJ(txt_NrCNPJ.Text)) Then
                 If Not IsNumeric(lbl_ID.Text) Then
-                    If Busca_Count("TBL_ENTIDADES", $"NR_CPFCNPJ LIKE '%{Replace(txt_NrCNPJ.Text, "'", "''")}%'") > 0 Then
+                    If Busca_Count("TBL_ENTIDADES_AUTORIZA_XML", $"NR_CPFCNPJ LIKE '%{Replace(txt_NrCNPJ.Text, "'", "''")}%' AND CD_FILIAL = {frm_Filial.txt_Codigo.Text}") > 0 Then
                         MsgBox("Já Existe Configuração para o CPF/CNPJ Informada.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_NrCNPJ,
                                            "Já Existe Configuração para o CPF/CNPJ Informada.", ErrorIconAlignment.MiddleLeft)
@@ -484,7 +484,7 @@ Public Class frmEntidadesAutorizacaoDownloadXML
                 End If
             End If
 
-            Codigo_Pesquisado = retornarValorConsulta(Of Integer)($"SELECT CD_AUTORIZACAO FROM TBL_ENTIDADES_AUTORIZA_XML WHERE NR_CPFCNPJ LIKE '%{Replace(txt_NrCNPJ.Text, "'", "''")}%'", 0, False)
+            Codigo_Pesquisado = retornarValorConsulta(Of Integer)($"SELECT CD_AUTORIZACAO FROM TBL_ENTIDADES_AUTORIZA_XML WHERE NR_CPFCNPJ LIKE '%{Replace(txt_NrCNPJ.Text, "'", "''")}%' AND CD_FILIAL = {frm_Filial.txt_Codigo.Text}", 0, False)
 
             If Codigo_Pesquisado > 0 Then
                 Call Localizar()
