@@ -202,6 +202,7 @@ Partial Public Class frmAcertoFinanceiroOperacoes
 
         ' The selected codes replace the field's whole content rather than being appended.
         If SelecionouRegistroPesquisa Then txtFiliaisPermitidas.Text = fPesquisa.codigoSelecionados
+        fPesquisa.Dispose()
 
 
     End Sub
@@ -222,6 +223,7 @@ Partial Public Class frmAcertoFinanceiroOperacoes
 
         ' As with branches, any earlier list of situations is overwritten by the new selection.
         If SelecionouRegistroPesquisa Then txtRestringirSituacaoTitulo.Text = fPesquisa.codigoSelecionados
+        fPesquisa.Dispose()
 
     End Sub
 
