@@ -306,13 +306,13 @@ Public Class frmAcertoFinanceiroTitulosTerceirosParcelas
             ' The row id is read separately because the locate query does not return CD_ID.
             codigoIdAtual = retornarValorConsulta(Of Integer)($"SELECT CD_ID FROM TBL_FINANCEIRO_ACERTO_FINANCEIRO_TITULOS_TERCEIROS_PARCELAS WHERE CD_TITULO_TERCEIRO = {txtCodigoTituloTerceiro.Text} AND NR_PARCELA = {numeroParcela}")
         Else
-            ' The number was not found, so start a new instalment instead. Novo(True) may still
-            ' ask to save whatever is on screen.
+            ' The number was not found, so start a new instalment instead, discarding whatever is
+            ' on screen.
             If txtValorParcela.Enabled Then
                 txtValorParcela.Focus()
             End If
             txtValorParcela.Text = "0,00"
-            Call Novo(True)
+            Call Novo(False)
         End If
 
     End Sub
@@ -460,7 +460,7 @@ Public Class frmAcertoFinanceiroTitulosTerceirosParcelas
             If Not btnEditar.Enabled AndAlso
                btnSalvar.Enabled AndAlso
                txtValorParcela.Text <> "" Then
-                If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then Call Gravar()
+                If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes AndAlso Not Gravar() Then Exit Sub
             End If
         End If
 
