@@ -353,7 +353,7 @@ Public Class frmClientesInscricoesProdutor
     'EXECUTA A EXCLUSÃO DE UM CADASTRO
     Private Sub Excluir()
         'Foco Botão Excluir
-        If btnExcluir.Enabled = True And txtItem.Enabled = False Then
+        If btnExcluir.Enabled = True And txtItem.Enabled = False And txtItem.Text <> "" Then
             My.Forms.frm_Principal.st_Status.Text = "Aguarde... Excluíndo Dados."
             estado = "EXCLUINDO"
             System.Windows.Forms.Application.DoEvents()
@@ -455,7 +455,7 @@ Public Class frmClientesInscricoesProdutor
                 ' input is dropped silently.
                 If txtDescricao.Text <> "" Then
                     If MsgBox("Salvar Registro?", vbQuestion + vbYesNo, My.Application.Info.Title) = vbYes Then
-                        Me.Gravar()
+                        If Me.Gravar() = False Then Exit Sub
                     End If
                 End If
             End If
@@ -642,6 +642,7 @@ Public Class frmClientesInscricoesProdutor
         Dim tela As New frmPesquisaPadraoPraticagem(parametros, 0)
 
         tela.ShowDialog()
+        tela.Dispose()
 
         ' The search form reports its choice through Variaveis.Codigo_Pesquisado, not through a
         ' return value.
@@ -726,7 +727,7 @@ Public Class frmClientesInscricoesProdutor
             ' that state. The mask is only applied when no error remains.
             Provider_Erro(My.Forms.frm_Principal.ErrorProvider, txtInscricaoProdutor, CheckIE(txtInscricaoProdutor.Text, montarUF.UF), ErrorIconAlignment.MiddleLeft)
             If My.Forms.frm_Principal.ErrorProvider.GetError(txtInscricaoProdutor) <> "" Then
-                Provider_Erro(My.Forms.frm_Principal.ErrorProvider, txtInscricaoProdutor, CheckIE(txtInscricaoProdutor.Text, montarUF.UF & " - " & txtInscricaoProdutor.Text), ErrorIconAlignment.MiddleLeft)
+                Provider_Erro(My.Forms.frm_Principal.ErrorProvider, txtInscricaoProdutor, CheckIE(txtInscricaoProdutor.Text, montarUF.UF) & " - " & txtInscricaoProdutor.Text, ErrorIconAlignment.MiddleLeft)
             Else
                 Provider_Erro(My.Forms.frm_Principal.ErrorProvider, txtInscricaoProdutor, "", ErrorIconAlignment.MiddleLeft)
                 txtInscricaoProdutor.Text = Mascara_IE(montarUF.UF, txtInscricaoProdutor.Text)
