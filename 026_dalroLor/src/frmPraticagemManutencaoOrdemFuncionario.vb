@@ -6,7 +6,7 @@ Public Class frmPraticagemManutencaoOrdemFuncionario
     Private _tbPermissoes As Recordset
     Private estado As String
     Private ordemFinalizada As Boolean = False
-    Private dtFuncionarios As New DataTable
+    Private dtFuncionarios As DataTable
     Private bsFuncionarios As New BindingSource
 
     ''' <summary>
@@ -340,14 +340,15 @@ Public Class frmPraticagemManutencaoOrdemFuncionario
 
     Private Sub Localizar(codigoItem As String)
         If Not IsNothing(dtFuncionarios) Then
-            ' In this branch the fields come from the grid's current row; codigoItem is not used.
-            txtItem.Text = dgvDetalhamento.CurrentRow.Cells("CD_ITEM").Value.ToString
-            txtFuncionario.Text = dgvDetalhamento.CurrentRow.Cells("CD_FUNCIONARIO").Value.ToString
-            lblFuncionario.Text = dgvDetalhamento.CurrentRow.Cells("DS_FUNCIONARIO").Value.ToString
-            txtDataInicio.Text = dgvDetalhamento.CurrentRow.Cells("DT_INICIO").Value.ToString
-            txtHoraInicio.Text = dgvDetalhamento.CurrentRow.Cells("HR_INICIO").Value.ToString
-            txtDataFim.Text = dgvDetalhamento.CurrentRow.Cells("DT_FIM").Value.ToString
-            txtHoraFim.Text = dgvDetalhamento.CurrentRow.Cells("HR_FIM").Value.ToString
+            ' In this branch the fields come from the held table's row for codigoItem.
+            Dim linha = dtFuncionarios.Select($"CD_ITEM = {codigoItem} and CD_ITEM_SERVICO = {txtItemServico.Text}").FirstOrDefault
+            txtItem.Text = linha("CD_ITEM").ToString
+            txtFuncionario.Text = linha("CD_FUNCIONARIO").ToString
+            lblFuncionario.Text = linha("DS_FUNCIONARIO").ToString
+            txtDataInicio.Text = linha("DT_INICIO").ToString
+            txtHoraInicio.Text = linha("HR_INICIO").ToString
+            txtDataFim.Text = linha("DT_FIM").ToString
+            txtHoraFim.Text = linha("HR_FIM").ToString
 
             ControlarBotoes(3)
             Exit Sub
@@ -427,9 +428,10 @@ Public Class frmPraticagemManutencaoOrdemFuncionario
             Return False
         ElseIf Not IsNothing(dtFuncionarios) Then
             If txtItem.Text <> "" Then
-                ' Existing rows are found by CD_ITEM alone, and the first match is updated.
-                Dim funcionarios = dtFuncionarios.Select($"CD_ITEM={txtItem.Text}")
+                ' Existing rows are found by CD_ITEM and CD_ITEM_SERVICO, and the first match is updated.
+                Dim funcionarios = dtFuncionarios.Select($"CD_ITEM={txtItem.Text} and CD_ITEM_SERVICO = {txtItemServico.Text}")
                 Dim linha = funcionarios.FirstOrDefault
+                If linha Is Nothing Then Return False
                 linha("CD_FUNCIONARIO") = txtFuncionario.Text
                 linha("DS_FUNCIONARIO") = lblFuncionario.Text
                 linha("CD_ITEM") = txtItem.Text
@@ -440,11 +442,12 @@ Public Class frmPraticagemManutencaoOrdemFuncionario
                 linha("CD_ITEM_SERVICO") = txtItemServico.Text
             Else
                 ' Values go in by position, so the held table's first ten columns must be in this
-                ' order. The new item number is the visible grid row count plus one; the grid
-                ' shows only this service item's rows, so three visible rows give item 4.
+                ' order. The new item number is the highest item of this service item in the
+                ' held table plus one, so items 1 and 3 give item 4.
+                Dim novoItem = dtFuncionarios.Select($"CD_ITEM_SERVICO = {txtItemServico.Text}").Select(Function(r) Convert.ToInt32(r("CD_ITEM"))).DefaultIfEmpty(0).Max() + 1
                 dtFuncionarios.Rows.Add(txtFuncionario.Text,
                                         lblFuncionario.Text,
-                                        dgvDetalhamento.Rows.Count + 1,
+                                        novoItem,
                                         txtDataInicio.Text,
                                         txtHoraInicio.Text,
                                         txtDataFim.Text,
@@ -452,6 +455,7 @@ Public Class frmPraticagemManutencaoOrdemFuncionario
                                         txtItemServico.Text,
                                         Variaveis.Codigo_Usuario,
                                         DateTime.Now)
+                txtItem.Text = novoItem.ToString
                 ' Reapplying the filter keeps the grid limited to the current service item after
                 ' the row is added.
                 FiltrarDataTabeleFuncionarios()
@@ -494,7 +498,7 @@ Public Class frmPraticagemManutencaoOrdemFuncionario
     ''' offers to discard the entry and start a new one.
     ''' </summary>
     Private Sub Excluir()
-        If btnExcluir.Enabled And Not txtItem.Enabled And Not ordemFinalizada Then
+        If btnExcluir.Enabled And txtItem.Text <> "" And Not ordemFinalizada Then
             frm_Principal.st_Status.Text = "Aguarde... Excluíndo Dados."
             estado = "EXCLUINDO"
             ' DoEvents lets the status text paint before the confirmation box blocks.
@@ -570,7 +574,7 @@ Public Class frmPraticagemManutencaoOrdemFuncionario
                     Exit Sub
                 ElseIf Not btnEditar.Enabled AndAlso btnSalvar.Enabled Then
                     If txtFuncionario.Text <> "" AndAlso MsgBox("Salvar Registro?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, My.Application.Info.Title) = MsgBoxResult.Yes Then
-                        Gravar()
+                        If Not Gravar() Then Exit Sub
                     End If
                 End If
             End If
@@ -608,8 +612,8 @@ Public Class frmPraticagemManutencaoOrdemFuncionario
                 btnSalvar.Enabled = False
                 btnEditar.Enabled = False
                 btnExcluir.Enabled = False
-
-                ControlarBotoes(LOCALIZAR_REGISTRO)
+                btnCancelar.Enabled = False
+                FuncoesPraticagem.DesabilitarControles(Me.pnlPratico.Controls, False)
             Else
                 Select Case Comando
                     Case ADICIONAR_REGISTRO
@@ -666,7 +670,7 @@ Public Class frmPraticagemManutencaoOrdemFuncionario
             End If
 
             If Not IsNothing(dtFuncionarios) Then
-                txtQuantidade.Text = dtFuncionarios.Rows.Count
+                txtQuantidade.Text = dtFuncionarios.DefaultView.Count
             End If
             frm_Principal.st_Status.Text = "Pronto."
 
