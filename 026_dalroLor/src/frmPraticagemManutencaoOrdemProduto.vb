@@ -68,6 +68,7 @@ Public Class frmPraticagemManutencaoOrdemProduto
             ' If the header row is not found, the form closes.
             If Not FuncoesPraticagem.LocalizarDadosPorTag(Me.gpxCabecalho.Controls, "TBL_PRATICAGEM_MANUTENCAO_ORDEM", sql) Then
                 Me.Close()
+                Exit Sub
             End If
 
             ' When there is no warehouse control, the warehouse fields are hidden. The warehouse
@@ -450,9 +451,9 @@ Public Class frmPraticagemManutencaoOrdemProduto
 
     Private Sub Excluir()
 
-        ' Deletion runs only while btnExcluir is enabled, which is in add or edit mode, and never
-        ' on a finished order. Otherwise the user is asked whether to cancel the entry.
-        If btnExcluir.Enabled And txtItem.Enabled = False And ordemFinalizada = False Then
+        ' Deletion runs only while btnExcluir is enabled and a stored item is shown, and never on
+        ' a finished order. Otherwise, e.g. for a new entry, the user is asked whether to cancel it.
+        If btnExcluir.Enabled And txtItem.Text <> "" And ordemFinalizada = False Then
             frm_Principal.st_Status.Text = "Aguarde... Excluíndo Dados."
             Me.estado = "EXCLUINDO"
             ' Lets the status text repaint before the confirmation box appears.
@@ -517,7 +518,7 @@ Public Class frmPraticagemManutencaoOrdemProduto
                         If btnSalvar.Enabled Then
                             If txtProduto.Text <> "" Then
                                 If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then
-                                    Gravar()
+                                    If Not Gravar() Then Exit Sub
                                 End If
                             End If
                         End If
@@ -554,7 +555,8 @@ Public Class frmPraticagemManutencaoOrdemProduto
                 btnSalvar.Enabled = False
                 btnEditar.Enabled = False
                 btnExcluir.Enabled = False
-                ControlarBotoes(LOCALIZAR_REGISTRO)
+                btnCancelar.Enabled = False
+                FuncoesPraticagem.DesabilitarControles(Me.pnlProdutos.Controls, False)
             Else
                 Select Case Comando
                     Case ADICIONAR_REGISTRO
@@ -673,6 +675,8 @@ Public Class frmPraticagemManutencaoOrdemProduto
             frm_Principal.st_Status.Text = "Pronto."
 
             If bs_Pesquisa.Count = 0 Then
+                txtQuantidadeItens.Text = "0"
+                txtTotalProdutos.Text = "0,00"
                 Return False ' Não teve resultado a consulta
             Else
                 txtQuantidadeItens.Text = bs_Pesquisa.Count
@@ -721,7 +725,7 @@ Public Class frmPraticagemManutencaoOrdemProduto
         Else
             ' Total is unit cost times quantity, with any point turned into a comma for display.
             ' For example, cost 12,50 and quantity 3 give 37,50.
-            txtValorTotal.Text = (Funcoes.ToDecimal(txtValorCusto.Text, 0) * Funcoes.ToInteger(txtQuantidade.Text, 0)).ToString.Replace(".", ",")
+            txtValorTotal.Text = (Funcoes.ToDecimal(txtValorCusto.Text, 0) * Funcoes.ToDecimal(txtQuantidade.Text, 0)).ToString.Replace(".", ",")
         End If
 
     End Function
