@@ -195,6 +195,7 @@ Public Class frmPraticagemNavio
             pp.filtroSqlPesquisa = String.Format("X_TIPO_BANDEIRA = {0} and TBL_PRATICAGEM_TIPO_NAVIO.CD_PRATICAGEM_TIPO_NAVIO = {1} and  VL_GRT_FINAL >= {2} and  VL_GRT_INICIAL <= {3}", cmbTipoBandeira.SelectedIndex, txtTipoNavio.Text, FormatDecimalValue(txtGRT.Text), FormatDecimalValue(txtGRT.Text))
             Dim frmPesquisa As New frmPesquisaPadraoPraticagem(pp, 0)
             frmPesquisa.ShowDialog()
+            frmPesquisa.Dispose()
             If SelecionouRegistroPesquisa Then
                 SelecionouRegistroPesquisa = False
                 FuncoesPraticagem.BuscaNomePesquisaSecundaria(Codigo_Pesquisado, "TBL_TABELA_PRECOS", lblTabelaPreco, txtTabelaPreco, "DS_TABELA_PRECO", "CD_TABELA_PRECO", "", True, False)
@@ -472,7 +473,7 @@ Public Class frmPraticagemNavio
         End If
 
         If txtGRT.Text = "0,00" Or txtGRT.Text = "" Then
-            Call Provider_Erro(frm_Principal.ErrorProvider, txtIRIN, "É obrigatório informar o GRT", ErrorIconAlignment.MiddleLeft)
+            Call Provider_Erro(frm_Principal.ErrorProvider, txtGRT, "É obrigatório informar o GRT", ErrorIconAlignment.MiddleLeft)
         End If
         If txtTabelaPreco.Text = "" Then
             Call Provider_Erro(frm_Principal.ErrorProvider, txtTabelaPreco, "É obrigatório informar a tabela de preço", ErrorIconAlignment.MiddleLeft)
@@ -555,11 +556,11 @@ Public Class frmPraticagemNavio
 
         If pSalvou Then
 
-            ' If the search closes without a choice, Codigo_Pesquisado stays 0 and Localizar runs
-            ' with 0.
+            ' If the search closes without a choice, Codigo_Pesquisado stays 0 and the displayed
+            ' record is kept.
             Codigo_Pesquisado = 0
             ChamarFormularioPesquisa()
-            Localizar(Codigo_Pesquisado)
+            If Codigo_Pesquisado <> 0 Then Localizar(Codigo_Pesquisado)
             bar_Menu.Focus()
 
 
