@@ -297,6 +297,7 @@ Public Class frmPraticagemPlanoManutencaoProdutos
                          where CD_PRATICAGEM_PLANO_MANUTENCAO = {0} and CD_ITEM_SERVICO = {1} and CD_ITEM_PRODUTO = {2}", txtPlano.Text, txtItemServico.Text, codigoItem)
 
         If LocalizarDadosPorTag(Me.Controls, "TBL_PRATICAGEM_PLANO_MANUTENCAO_PRODUTOS", filtro) Then
+            ReDim Vetor_Dados_Anterior(0)
             ControlarBotoes(LOCALIZAR_REGISTRO)
 
             BuscaNomePesquisaSecundaria(txtProduto.Text, "TBL_MATERIAIS", lblProduto, txtProduto, "DS_MATERIAL", "CD_MATERIAL", "", True, False)
@@ -375,7 +376,7 @@ Public Class frmPraticagemPlanoManutencaoProdutos
 
     Private Sub Excluir()
 
-        If btnExcluir.Enabled And Not txtItem.Enabled Then
+        If btnExcluir.Enabled And IsNumeric(txtItem.Text) Then
             frm_Principal.st_Status.Text = "Aguarde... Excluíndo Dados."
             estado = "EXCLUINDO"
             Application.DoEvents()
@@ -434,7 +435,7 @@ Public Class frmPraticagemPlanoManutencaoProdutos
             If btnEditar.Enabled = False Then
                 If btnSalvar.Enabled = True Then
                     If txtProduto.Text <> "" Then
-                        If MsgBox("Salvar Registro?", vbQuestion + vbYesNo, My.Application.Info.Title) = vbYes Then Gravar()
+                        If MsgBox("Salvar Registro?", vbQuestion + vbYesNo, My.Application.Info.Title) = vbYes AndAlso Not Gravar() Then Exit Sub
                     End If
                 End If
             End If
@@ -464,8 +465,9 @@ Public Class frmPraticagemPlanoManutencaoProdutos
                 btnSalvar.Enabled = False
                 btnEditar.Enabled = False
                 btnExcluir.Enabled = False
+                btnCancelar.Enabled = False
 
-                ControlarBotoes(LOCALIZAR_REGISTRO)
+                DesabilitarControles(pnlProdutos.Controls, False)
 
             Else
 
