@@ -266,6 +266,7 @@ Public Class frmPraticagemPlanoManutencaoServicos
                              codigoItem)
 
         If LocalizarDadosPorTag(Me.Controls, NOME_TABELA, strSQL) Then
+            ReDim Vetor_Dados_Anterior(0)
             Me.ControlarBotoes(3)
 
             BuscaNomePesquisaSecundaria(Me.txtServico.Text,
@@ -367,7 +368,7 @@ Public Class frmPraticagemPlanoManutencaoServicos
     End Sub
 
     Private Sub Excluir()
-        If Me.btnExcluir.Enabled = True And txtItem.Enabled = False Then
+        If Me.btnExcluir.Enabled = True And txtItem.Enabled = False And IsNumeric(txtItem.Text) Then
 
             frm_Principal.st_Status.Text = "Aguarde... Excluíndo Dados."
 
@@ -465,7 +466,7 @@ Termina:
                 If btnSalvar.Enabled Then
                     If txtServico.Text <> "" Then
                         If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then
-                            Me.Gravar()
+                            If Not Me.Gravar() Then Exit Sub
                         End If
                     End If
                 End If
@@ -500,8 +501,9 @@ Termina:
                 Me.btnSalvar.Enabled = False
                 Me.btnEditar.Enabled = False
                 Me.btnExcluir.Enabled = False
+                Me.btnCancelar.Enabled = False
 
-                ControlarBotoes(LOCALIZAR_REGISTRO)
+                DesabilitarControles(pnlServicos.Controls, False)
             Else
                 Select Case Comando
                     Case ADICIONAR_REGISTRO
@@ -521,9 +523,9 @@ Termina:
                             txtDataUltimaExecucao.Enabled = True
 
                             frm_Principal.ErrorProvider.Clear()
-
-                            Loading_Fim(False)
                         End If
+
+                        Loading_Fim(False)
 
                     Case ALTERAR_REGISTRO
                         If _tbPermissoes.Fields("X_ALTERAR").Value Then
