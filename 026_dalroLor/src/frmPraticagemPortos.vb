@@ -49,7 +49,7 @@ Public Class frmPraticagemPortos
     ''' <summary>
     ''' Asks to save only for users with alter permission and only while btnEditar is disabled,
     ''' which is the state during add or edit. The form disposes itself only when the reason is
-    ''' MdiFormClosing, which is also how the Escape key closes it.
+    ''' MdiFormClosing.
     ''' </summary>
     Private Sub Evento_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Try
@@ -185,11 +185,9 @@ Public Class frmPraticagemPortos
 
     Private Sub bar_Menu_PreviewKeyDown(sender As Object, e As PreviewKeyDownEventArgs) Handles bar_Menu.PreviewKeyDown
         If e.KeyCode = Keys.Escape Then
-            ' No real close is under way here, so MdiFormClosing is passed to make the handler
-            ' dispose the form itself. Cancel starts as True, so Yes or No end in Dispose and
-            ' Cancel leaves the form open.
-            Dim _close = New FormClosingEventArgs(CloseReason.MdiFormClosing, True)
-            Call Evento_FormClosing(Me, _close)
+            ' Closing the form runs the FormClosing handler, which asks to save, and then the
+            ' FormClosed handler, which releases the resources. Cancel leaves the form open.
+            Me.Close()
         End If
     End Sub
 
@@ -253,6 +251,8 @@ Public Class frmPraticagemPortos
 
         If LocalizarDadosPorTag(Me.Controls, "TBL_PRATICAGEM_PORTO", "CD_PRATICAGEM_PORTO", codigoPorto) Then
 
+            ' A record loaded from the database starts a new baseline for the change history.
+            Vetor_Dados_Anterior = New String(0) {}
             ControlarBotoes(LOCALIZAR_REGISTRO)
 
             BuscaNomePesquisaSecundaria(txtCidade.Text,
@@ -405,7 +405,7 @@ Public Class frmPraticagemPortos
             If btnEditar.Enabled = False AndAlso btnSalvar.Enabled AndAlso txtNome.Text <> "" Then
                 If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then
                     If ValidarDadosInformados() Then
-                        Return Gravar()
+                        If Not Gravar() Then Return False
                     Else
                         Return False
                     End If
@@ -449,8 +449,9 @@ Public Class frmPraticagemPortos
             Codigo_Pesquisado = 0
             ChamarFormularioPesquisa()
 
-            ' The search dialog leaves the chosen code in Codigo_Pesquisado.
-            Call Localizar(Codigo_Pesquisado)
+            ' The search dialog leaves the chosen code in Codigo_Pesquisado; it stays 0 when the
+            ' search is closed without a choice, and the displayed record is kept.
+            If Codigo_Pesquisado <> 0 Then Call Localizar(Codigo_Pesquisado)
         End If
     End Sub
 
@@ -515,7 +516,8 @@ Public Class frmPraticagemPortos
 
 
                         ' Each time a record is shown, the screen is read again and compared with
-                        ' the previous reading to write the change history.
+                        ' the previous reading to write the change history (Localizar clears that
+                        ' reading when it loads a record).
                         Vetor_Dados_Atual = Carrega_Vetor_Dados_Tela(Me)
 
                         ' The field arrays start with a single element, so the first record shown
