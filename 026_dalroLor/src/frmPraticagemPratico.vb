@@ -17,8 +17,8 @@ Public Class frmPraticagemPratico
     Private codigoAtual As Object = 0
     ''' <summary>
     ''' Both snapshots start with one element. While Vetor_Dados_Anterior has that size, the check
-    ''' in ControlarBotoes skips the change log, so the first record loaded only becomes the
-    ''' baseline.
+    ''' in ControlarBotoes skips the change log. Loading another record and starting a new one
+    ''' reset it, so such a record only becomes the baseline.
     ''' </summary>
     Dim Vetor_Dados_Atual(0) As String
     Dim Vetor_Dados_Anterior(0) As String
@@ -68,9 +68,8 @@ Public Class frmPraticagemPratico
                                        MsgBoxStyle.OkCancel Or MsgBoxStyle.DefaultButton3 Or MsgBoxStyle.Question Or MsgBoxStyle.AbortRetryIgnore, _
                                        My.Application.Info.Title)
                         Case MsgBoxResult.Cancel : e.Cancel = True : Exit Sub
-                        ' Me.Dispose is only reached for the MdiFormClosing reason, which is also
-                        ' the reason built by the Escape emulation. If Gravar fails, the form
-                        ' stays open.
+                        ' Me.Dispose is only reached for the MdiFormClosing reason. If Gravar
+                        ' fails, the form stays open.
                         Case MsgBoxResult.Yes : If Not Me.Gravar() Then e.Cancel = True : Exit Sub
                             If e.CloseReason = CloseReason.MdiFormClosing Then Me.Dispose()
                         Case MsgBoxResult.No
@@ -152,10 +151,8 @@ Public Class frmPraticagemPratico
 
     Private Sub bar_Menu_PreviewKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs) Handles bar_Menu.PreviewKeyDown
         If e.KeyCode = Keys.Escape Then
-            ' This is not a real close, so the MdiFormClosing reason is what makes
-            ' Evento_FormClosing dispose the form itself.
-            Dim closeEmulation As New FormClosingEventArgs(CloseReason.MdiFormClosing, True)
-            Evento_FormClosing(Me, closeEmulation)
+            ' A real close runs Evento_FormClosing and then FormClosed, which releases resources.
+            Me.Close()
         End If
     End Sub
 #End Region
@@ -179,6 +176,7 @@ Public Class frmPraticagemPratico
     End Sub
     Private Sub Localizar(ByVal codigoPratico As String)
         If LocalizarDadosPorTag(Me.Controls, "TBL_PRATICAGEM_PRATICO", "CD_PRATICAGEM_PRATICO", codigoPratico) Then
+            If Val(codigoPratico) <> Val(codigoAtual) Then ReDim Vetor_Dados_Anterior(0)
             ControlarBotoes(LOCALIZAR_REGISTRO)
             codigoAtual = txtCodigo.Text
             ' Val makes the filter numeric, e.g. Val("12a") = 12 and Val("abc") = 0.
@@ -296,6 +294,7 @@ Public Class frmPraticagemPratico
 
 
         Call ControlarBotoes(ADICIONAR_REGISTRO)
+        ReDim Vetor_Dados_Anterior(0)
         ' Reset to 0 so that any code typed next differs from it and triggers a lookup.
         codigoAtual = 0
         frm_Principal.st_Status.Text = "Pronto."
@@ -319,8 +318,8 @@ Public Class frmPraticagemPratico
         If salvou Then
             ChamarFormularioPesquisa()
             ' ChamarFormularioPesquisa sets Codigo_Pesquisado to 0 before opening the dialog, so
-            ' this sees 0 unless the dialog sets it.
-            Localizar(Variaveis.Codigo_Pesquisado)
+            ' it stays 0 when the dialog is closed without a choice, and the record shown is kept.
+            If Variaveis.Codigo_Pesquisado <> 0 Then Localizar(Variaveis.Codigo_Pesquisado)
         End If
     End Sub
     Private Sub ControlarBotoes(ByVal Comando As Byte)
