@@ -493,11 +493,12 @@ Public Class frmPraticagemRebocadores
 
         If resultado Then
             frm_Nome = Name
-            ' Reset so a search closed without a choice does not reuse an old code. The dialog is
-            ' modal, so the code is read only after it closes.
+            ' Reset so a search closed without a choice does not reuse an old code; then nothing
+            ' is looked up and the record shown is kept. The dialog is modal, so the code is read
+            ' only after it closes.
             Codigo_Pesquisado = 0
             ChamarFormularioPesquisa()
-            Localizar(Codigo_Pesquisado)
+            If Codigo_Pesquisado <> 0 Then Localizar(Codigo_Pesquisado)
         End If
     End Sub
 
@@ -600,8 +601,9 @@ Public Class frmPraticagemRebocadores
     End Sub
 
     Private Sub LiberarRecursos()
-        ' Closed only when open, since the load may have failed before the recordset was opened.
-        If _tbPermissoes.State = ADODB.ObjectStateEnum.adStateOpen Then _tbPermissoes.Close()
+        ' Closed only when open, since the load may have failed before the recordset was opened
+        ' or even assigned.
+        Fechar_Recordset(_tbPermissoes)
         _tbPermissoes = Nothing
         Call Libera_Form(Me)
     End Sub
