@@ -196,6 +196,7 @@ Public Class frmPraticagemTipoNavio
 
     Private Sub Localizar(codigoTipoNavio As String)
         If FuncoesPraticagem.LocalizarDadosPorTag(Controls, "TBL_PRATICAGEM_TIPO_NAVIO", "CD_PRATICAGEM_TIPO_NAVIO", codigoTipoNavio) Then
+            ReDim Vetor_Dados_Anterior(0)
             ControlarBotoes(LOCALIZAR_REGISTRO)
 
             codigoAtual = txtCodigo.Text
@@ -376,7 +377,7 @@ Public Class frmPraticagemTipoNavio
 
         If _gravado Then
             ChamarFormularioPesquisa()
-            Localizar(Codigo_Pesquisado)
+            If Val(Codigo_Pesquisado) <> 0 Then Localizar(Codigo_Pesquisado)
         End If
     End Sub
 
@@ -401,6 +402,7 @@ Public Class frmPraticagemTipoNavio
                         ' only shown, as in the other modes.
                         Procedures.Habilita_Campo(IIf(_tbPermissoes!X_INCLUIR, 1, 2), Me)
                         FuncoesPraticagem.InicializaCamposPorTag(Controls)
+                        ReDim Vetor_Dados_Anterior(0)
                         btnCancelar.Enabled = True
                         btnEditar.Enabled = False
                         ' In add mode, btnExcluir needs both the include and the delete right.
@@ -431,9 +433,9 @@ Public Class frmPraticagemTipoNavio
                         btnSalvar.Enabled = False
                         FuncoesPraticagem.SetarFocoBarMenu(Me, bar_Menu)
                         frm_Principal.ErrorProvider.Clear()
-                        ' Snapshots the shown values on every entry to browse mode. The initial
-                        ' arrays hold one element, so the first load after opening writes no
-                        ' history. Each later load or save passes the new and previous snapshots
+                        ' Snapshots the shown values on every entry to browse mode. The previous
+                        ' snapshot holds one element at first and after a load or add mode, so a
+                        ' loaded or new record writes no history. Each later save passes the new and previous snapshots
                         ' to Grava_Vetor_Dados_Tela, then keeps the new one as previous.
                         Vetor_Dados_Atual = Procedures.Carrega_Vetor_Dados_Tela(Me)
                         If Vetor_Dados_Anterior.Length > 1 Then
