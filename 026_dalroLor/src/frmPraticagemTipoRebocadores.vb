@@ -345,8 +345,9 @@ Public Class frmPraticagemTipoRebocadores
 
         If CanExecute Then
             ChamarFormularioPesquisa()
-            ' ShowDialog blocks, so Codigo_Pesquisado is read after the dialog closes.
-            Localizar(Codigo_Pesquisado)
+            ' ShowDialog blocks, so Codigo_Pesquisado is read after the dialog closes. It stays 0
+            ' when the dialog is closed without a choice, and the record shown is kept.
+            If Codigo_Pesquisado <> 0 Then Localizar(Codigo_Pesquisado)
         End If
     End Sub
 
