@@ -99,6 +99,7 @@ Partial Public Class frm_Analise_Credito
                 Dim Conta As New ADODB.Recordset
                 Dim Sql As String
 
+                Try
                 With Conta
                     .ActiveConnection = ConexaoBd.CnBanco
                     .CursorLocation = CursorLocationEnum.adUseServer
@@ -154,6 +155,10 @@ Partial Public Class frm_Analise_Credito
                     End If
 
                 End With
+                Finally
+                    If Conta.State = ObjectStateEnum.adStateOpen AndAlso Conta.EditMode <> EditModeEnum.adEditNone Then Conta.CancelUpdate()
+                    Fechar_Recordset(Conta)
+                End Try
 
             Else
 
@@ -185,7 +190,7 @@ Partial Public Class frm_Analise_Credito
                     IIf(IsNumeric(txtAgenciaDv.Text), txtAgenciaDv.Text, "NULL") & ", " & _
                    IIf(IsNumeric(txt_Modalidade_Pagamento.Text), txt_Modalidade_Pagamento.Text, "NULL") & ", '" & _
                    Replace(txt_Telefone_Conta.Text, "'", "''") & "', '" & _
-                   Format(CDate(txt_DtAbertura_Conta.Text), "yyyyMMdd") & "', 1, " & _
+                   Format(CDate(txt_DtAbertura_Conta.Text), "yyyyMMdd") & "', " & cmb_Utiliza_DDA.SelectedIndex & ", " & _
                     "        " & cmbContaPoupanca.SelectedIndex & "," & cmbContaPadrao.SelectedIndex & ", " &
                     IIf(IsNumeric(txtEntidadeFavorecido.Text), txtEntidadeFavorecido.Text, "NULL") &
                     ")")
@@ -238,6 +243,7 @@ Partial Public Class frm_Analise_Credito
                 Dim Referencia As New ADODB.Recordset
                 Dim Sql As String
 
+                Try
                 With Referencia
                     .ActiveConnection = ConexaoBd.CnBanco
                     .CursorLocation = CursorLocationEnum.adUseServer
@@ -260,6 +266,10 @@ Partial Public Class frm_Analise_Credito
                     End If
 
                 End With
+                Finally
+                    If Referencia.State = ObjectStateEnum.adStateOpen AndAlso Referencia.EditMode <> EditModeEnum.adEditNone Then Referencia.CancelUpdate()
+                    Fechar_Recordset(Referencia)
+                End Try
 
             Else
 
@@ -339,6 +349,7 @@ Partial Public Class frm_Analise_Credito
                 Dim Socio As New ADODB.Recordset
                 Dim Sql As String
 
+                Try
                 With Socio
                     .ActiveConnection = ConexaoBd.CnBanco
                     .CursorLocation = CursorLocationEnum.adUseServer
@@ -373,6 +384,10 @@ Partial Public Class frm_Analise_Credito
                     End If
 
                 End With
+                Finally
+                    If Socio.State = ObjectStateEnum.adStateOpen AndAlso Socio.EditMode <> EditModeEnum.adEditNone Then Socio.CancelUpdate()
+                    Fechar_Recordset(Socio)
+                End Try
 
             Else
 
