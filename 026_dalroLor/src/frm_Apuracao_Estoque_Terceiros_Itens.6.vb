@@ -359,7 +359,7 @@ Partial Public Class frm_Apuracao_Estoque_Terceiros_Itens
             End If
 
         Catch ex As Exception
-
+            Call Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " + Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
 
