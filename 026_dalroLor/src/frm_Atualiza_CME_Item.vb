@@ -18,6 +18,7 @@ Public Class frm_Atualiza_CME_Item
     ''' caller-dependent branch reads this copy instead.
     ''' </summary>
     Dim frm_Chamou_Tela As String = ""
+    Private _itensNaoAtualizados As Boolean
 
     Public Sub New()
         InitializeComponent()
@@ -263,6 +264,7 @@ Public Class frm_Atualiza_CME_Item
             Dim cmdPedidos As String
 
             cmdPedidos = ""
+            _itensNaoAtualizados = False
             ' For an unknown caller no branch runs, yet the success message below is still shown.
             Select Case frm_Chamou_Tela
                 Case "frm_Pedidos_Itens"
@@ -313,8 +315,8 @@ Public Class frm_Atualiza_CME_Item
                                 frm_Principal.st_Status.Text = "Aguarde... Atualizando Natureza Produto [" & .Fields("CD_MATERIAL").Value & "]."
                                 Application.DoEvents()
                                 ' AtualizaCmeItem catches its own errors. A failing item is
-                                ' reported, the loop moves on to the next item, and the success
-                                ' message still appears at the end.
+                                ' reported, the loop moves on to the next item, and a warning
+                                ' replaces the success message at the end.
                                 AtualizaCmeItem("TBL_NOTAS_FATURAMENTO_ITENS", txt_CME.Text, lbl_CME.Text, .Fields("CD_ID").Value, .Fields("CD_MATERIAL").Value)
                                 .MoveNext()
                             Loop
@@ -359,6 +361,11 @@ Public Class frm_Atualiza_CME_Item
                     '------------------------------------------------------------------------------------
             End Select
 
+            If _itensNaoAtualizados Then
+                MsgBox("Existem Itens que não Foram Atualizados. Favor Verificar!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                Exit Sub
+            End If
+
             MsgBox("VALORES ATUALIZADOS COM SUCESSO!", MsgBoxStyle.Information, My.Application.Info.Title)
             Me.Close()
 
@@ -374,6 +381,7 @@ Public Class frm_Atualiza_CME_Item
             ' old CME.
             Dim entidadeNota = ObterEntidade()
             If entidadeNota Is Nothing Then
+                _itensNaoAtualizados = True
                 Exit Sub
             End If
 
@@ -395,6 +403,7 @@ Public Class frm_Atualiza_CME_Item
             ' Long. The Catch below reports it and the item stays unchanged.
             _notaVendaRepositorio.AtualizaCmeItemEntregaFutura(tabela, CInt(codigoCme), descricaoCme, CInt(codigo), aliquotaIcms)
         Catch ex As Exception
+            _itensNaoAtualizados = True
             Procedures.Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
