@@ -151,6 +151,8 @@ Public Class frm_Atualiza_Observacoes
                 Case "frm_Orcamentos_Balcao_Item"
                     Call CnBanco.Execute("UPDATE DBO.TBL_ORCAMENTOS_ITENS SET DS_OBS = '" & txt_OBS.Text.Replace("'", "''") & "' WHERE CD_ID = " & frm_Orcamentos_Balcao.lbl_ID.Text)
 
+                    Call GravarMD5(String.Format("CD_ID = {0}", frm_Orcamentos_Balcao.lbl_ID.Text), "TBL_ORCAMENTOS_ITENS", "")
+
                     Call Atualiza_Registro_D4(frm_Orcamentos_Balcao.lbl_Cod.Text, frm_Orcamentos_Balcao.lbl_ID.Text, "ORCAMENTO_ITEM", True, 1)
 
                 Case "frm_NotaFiscal_Entrada"
@@ -161,8 +163,6 @@ Public Class frm_Atualiza_Observacoes
             MsgBox("OBSERVAÇÕES ATUALIZADAS COM SUCESSO!", 64, My.Application.Info.Title)
             frm_Principal.st_Status.Text = "Pronto."
             Me.Close()
-
-            Call GravarMD5(String.Format("CD_ID = {0}", frm_Orcamentos_Balcao.lbl_ID.Text), "TBL_ORCAMENTOS_ITENS", "")
 
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Name, Nothing)
