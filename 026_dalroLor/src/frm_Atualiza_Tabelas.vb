@@ -56,7 +56,7 @@ Public Class frm_Atualiza_Tabelas
 
             With TbLimpa
                 If .State = 1 Then .Close()
-                NSQL = "Select * from TB_Tabela_Banco WHERE ID_Tb_Banco_Enviado = " & Codigo_Pesquisado & ")"
+                NSQL = "Select * from TB_Tabela_Banco WHERE ID_Tb_Banco_Enviado = " & Codigo_Pesquisado
                 .Open(NSQL, , 2, 2)
 
                 ' Cleared after use, so a later call does nothing until a new code is set.
@@ -145,7 +145,7 @@ Public Class frm_Atualiza_Tabelas
                     cmb_Tabela.Items.Add("NÃO SELECIONADO")
 
                     While Not .EOF
-                        If Mid(.Fields("Name").Value, 1, 4) = "TAB_" Or Mid(.Fields("Name").Value, 1, 4) = "TB_" Then
+                        If Mid(.Fields("Name").Value, 1, 4) = "TAB_" Or Mid(.Fields("Name").Value, 1, 3) = "TB_" Then
                             cmb_Tabela.Items.Add(.Fields("Name").Value)
                         End If
                         .MoveNext()
@@ -194,6 +194,7 @@ Public Class frm_Atualiza_Tabelas
         Try
             If TbLimpa.State = 1 Then TbLimpa.Close()
             TbLimpa = Nothing
+            If CnBanco_Limpa.State = 1 Then CnBanco_Limpa.Close()
 
             Call Libera_Form(Me)
 
@@ -244,6 +245,8 @@ Public Class frm_Atualiza_Tabelas
             TbLimpa.ActiveConnection = CnBanco_Limpa
             TbLimpa.CursorLocation = 3
 
+            Call Localizar()
+
             Me.WindowState = FormWindowState.Normal
 
         Catch Ex As Exception
@@ -266,7 +269,6 @@ Public Class frm_Atualiza_Tabelas
 
             ' Taken from the label on frm_Usuarios; Localizar returns at once when it is 0.
             Codigo_Pesquisado = frm_Usuarios.lbl_Cod.Text
-            Call Localizar()
 
         Catch Ex As Exception
             Trata_Erros(Ex.Message & vbNewLine & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
@@ -314,7 +316,7 @@ Public Class frm_Atualiza_Tabelas
                 Application.DoEvents()
 
                 If .State = 1 Then .Close()
-                NSQL = "SELECT COLUMN_NAME FROM INFORMATION_SCHEMA.COLUMNS WHERE TABLE_NAME = '" & Texto_SQL(Tabela) & "' AND COLUMN_NAME = '" & Texto_SQL(Coluna_Tabela) & "'"
+                NSQL = "SELECT COLUMN_NAME FROM INFORMATION_SCHEMA.COLUMNS WHERE TABLE_NAME = '" & Texto_SQL(Tabela) & "'"
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, tb_Origem, NSQL)
                 NSQL = String.Empty
 
@@ -475,6 +477,12 @@ Public Class frm_Atualiza_Tabelas
         Return "[" & Replace(CStr(Valor), "]", "]]") & "]"
     End Function
 
+    Private Function Nulo_SQL(ByVal Valor As Object) As String
+        ' Turns IS_NULLABLE (YES or NO) into NULL or NOT NULL.
+        If UCase(CStr(Valor)) = "YES" Then Return "NULL"
+        Return "NOT NULL"
+    End Function
+
     Private Sub btn_Executar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Executar.Click
 
         Try
@@ -497,6 +505,7 @@ Public Class frm_Atualiza_Tabelas
             Dim Data_Type_Origem As String = ""
             Dim End_Logradouro_Receptor_Sistema As String = ""
             Dim Constraint_Name_Default As String = ""
+            Dim Falha_Atualizacao As Boolean = False
 
             Dim N_E_W_SELECT As String
 
@@ -579,9 +588,9 @@ Public Class frm_Atualiza_Tabelas
                                 N_E_W_CAMPOS = N_E_W_CAMPOS & "ALTER TABLE " & Nome_SQL(Tabela_Receptor) & " "
 
                                 If IsDBNull(tb_Receptor.Fields("COLUMN_DEFAULT").Value) Then
-                                    N_E_W_CAMPOS = N_E_W_CAMPOS & "ADD " & Nome_SQL(tb_Receptor.Fields("COLUMN_NAME").Value) & " " & Data_Type_Origem & " " & tb_Receptor.Fields("IS_NULLABLE").Value & " "
+                                    N_E_W_CAMPOS = N_E_W_CAMPOS & "ADD " & Nome_SQL(tb_Receptor.Fields("COLUMN_NAME").Value) & " " & Data_Type_Origem & " " & Nulo_SQL(tb_Receptor.Fields("IS_NULLABLE").Value) & " "
                                 Else
-                                    N_E_W_CAMPOS = N_E_W_CAMPOS & "ADD " & Nome_SQL(tb_Receptor.Fields("COLUMN_NAME").Value) & " " & Data_Type_Origem & " DEFAULT " & tb_Receptor.Fields("COLUMN_DEFAULT").Value & " " & tb_Receptor.Fields("IS_NULLABLE").Value & " "
+                                    N_E_W_CAMPOS = N_E_W_CAMPOS & "ADD " & Nome_SQL(tb_Receptor.Fields("COLUMN_NAME").Value) & " " & Data_Type_Origem & " DEFAULT " & tb_Receptor.Fields("COLUMN_DEFAULT").Value & " " & Nulo_SQL(tb_Receptor.Fields("IS_NULLABLE").Value) & " "
                                 End If
 
                             Else
@@ -593,7 +602,7 @@ Public Class frm_Atualiza_Tabelas
                                 If Not Get_DataType_Coluna_Tabela_Local(Data_Type_Origem, tb_Receptor.Fields("IS_NULLABLE").Value, IIf(IsDBNull(tb_Receptor.Fields("COLUMN_DEFAULT").Value), "", tb_Receptor.Fields("COLUMN_DEFAULT").Value), Tabela_Receptor, tb_Receptor.Fields("COLUMN_NAME").Value, Constraint_Name_Default) Then
 
                                     N_E_W_CAMPOS = N_E_W_CAMPOS & "ALTER TABLE " & Nome_SQL(Tabela_Receptor) & " "
-                                    N_E_W_CAMPOS = N_E_W_CAMPOS & "ALTER COLUMN " & Nome_SQL(tb_Receptor.Fields("COLUMN_NAME").Value) & " " & Data_Type_Origem & " " & tb_Receptor.Fields("IS_NULLABLE").Value & " "
+                                    N_E_W_CAMPOS = N_E_W_CAMPOS & "ALTER COLUMN " & Nome_SQL(tb_Receptor.Fields("COLUMN_NAME").Value) & " " & Data_Type_Origem & " " & Nulo_SQL(tb_Receptor.Fields("IS_NULLABLE").Value) & " "
 
                                     ' A default is added back only when the remote column had a
                                     ' named default and the local drop succeeded. Otherwise no
@@ -618,9 +627,9 @@ Public Class frm_Atualiza_Tabelas
                                 N_E_W_CAMPOS &= "("
 
                                 If IsDBNull(tb_Receptor.Fields("COLUMN_DEFAULT").Value) Then
-                                    N_E_W_CAMPOS = N_E_W_CAMPOS & vbTab & Nome_SQL(tb_Receptor.Fields("COLUMN_NAME").Value) & " " & Data_Type_Origem & " " & tb_Receptor.Fields("IS_NULLABLE").Value & " "
+                                    N_E_W_CAMPOS = N_E_W_CAMPOS & vbTab & Nome_SQL(tb_Receptor.Fields("COLUMN_NAME").Value) & " " & Data_Type_Origem & " " & Nulo_SQL(tb_Receptor.Fields("IS_NULLABLE").Value) & " "
                                 Else
-                                    N_E_W_CAMPOS = N_E_W_CAMPOS & vbTab & Nome_SQL(tb_Receptor.Fields("COLUMN_NAME").Value) & " " & Data_Type_Origem & " DEFAULT " & tb_Receptor.Fields("COLUMN_DEFAULT").Value & " " & tb_Receptor.Fields("IS_NULLABLE").Value & " "
+                                    N_E_W_CAMPOS = N_E_W_CAMPOS & vbTab & Nome_SQL(tb_Receptor.Fields("COLUMN_NAME").Value) & " " & Data_Type_Origem & " DEFAULT " & tb_Receptor.Fields("COLUMN_DEFAULT").Value & " " & Nulo_SQL(tb_Receptor.Fields("IS_NULLABLE").Value) & " "
                                 End If
 
                                 N_E_W_CAMPOS &= ")"
@@ -644,11 +653,14 @@ Public Class frm_Atualiza_Tabelas
                                     Dim tbcp = CnBanco.Execute(N_E_W_CAMPOS)
                                     ' MoveNext is called on both the success and the failure path,
                                     ' so a failed statement moves on to the next column instead of
-                                    ' repeating. Execute errors are swallowed and not reported.
+                                    ' repeating. Execute errors are reported and noted for the
+                                    ' final message.
                                     tb_Receptor.MoveNext()
                                     Exit While
 
                                 Catch Exs As Exception
+                                    Falha_Atualizacao = True
+                                    Trata_Erros(Exs.Message & vbNewLine & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
                                     tb_Receptor.MoveNext()
                                     Exit While
                                 End Try
@@ -886,10 +898,9 @@ Public Class frm_Atualiza_Tabelas
                             ' line comments in the view body still end at their line break.
                             N_E_W_CAMPOS = Replace(N_E_W_CAMPOS, vbTab, "")
                             N_E_W_CAMPOS = Replace(N_E_W_CAMPOS, vbCr, "")
-                            ' The whole definition is uppercased, including any string literals in
-                            ' the view body. WITH VIEW_METADATA is then inserted right after the
-                            ' "VIEW DBO.<name>" header.
-                            N_E_W_CAMPOS = Replace(N_E_W_CAMPOS.ToUpper(), "VIEW DBO." & tb_Receptor.Fields("name").Value, "VIEW DBO." & tb_Receptor.Fields("name").Value & " " & "WITH VIEW_METADATA" & " ")
+                            ' The header is matched ignoring case, and WITH VIEW_METADATA is
+                            ' inserted right after the "VIEW DBO.<name>" header.
+                            N_E_W_CAMPOS = Replace(N_E_W_CAMPOS, "VIEW DBO." & tb_Receptor.Fields("name").Value, "VIEW DBO." & tb_Receptor.Fields("name").Value & " " & "WITH VIEW_METADATA" & " ", 1, -1, CompareMethod.Text)
 
                             If Conta_View > 0 Then
                                 st_Status.Text = "Alterando view..."
@@ -921,9 +932,9 @@ Public Class frm_Atualiza_Tabelas
 
             tb_Receptor = Nothing
 
-            ' Reached whenever no exception escapes to the outer Catch. Statements that failed
-            ' above were swallowed and do not stop this message.
-            Dim Retorno As MsgBoxResult = MsgBox("Atualização concluída com sucesso.", vbInformation + vbOKOnly, My.Application.Info.Title)
+            ' Reached whenever no exception escapes to the outer Catch. A failed column statement
+            ' changes this message; other failures above were swallowed.
+            Dim Retorno As MsgBoxResult = MsgBox(IIf(Falha_Atualizacao, "Atualização concluída com erros.", "Atualização concluída com sucesso."), vbInformation + vbOKOnly, My.Application.Info.Title)
             st_Status.Text = "Pronto"
 
         Catch Ex As Exception
