@@ -92,12 +92,12 @@ Partial Public Class frm_Auditoria_MFD
     Private Function X_Divergencia_Cabecalho(ByRef TbTmp As ADODB.Fields, ByRef Cd_Pdv As String) As Boolean
 
         Dim x_Achou_Jogou_Na_Temp As Boolean = False
+        Dim Tb_Sistema As New ADODB.Recordset
 
         Try
 
             Dim Sql As String = String.Empty
 
-            Dim Tb_Sistema As New ADODB.Recordset
             With Tb_Sistema
                 .ActiveConnection = CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClientBatch
@@ -153,6 +153,7 @@ Partial Public Class frm_Auditoria_MFD
             Return x_Achou_Jogou_Na_Temp
 
         Catch ex As Exception
+            Fechar_Recordset(Tb_Sistema)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
             Return x_Achou_Jogou_Na_Temp
         End Try
@@ -221,7 +222,7 @@ Partial Public Class frm_Auditoria_MFD
 
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
-            Return x_Achou_Jogou_Na_Temp
+            Return True
         End Try
     End Function
 
