@@ -210,7 +210,7 @@ Partial Public Class frm_Auditoria_MFD
             Nav_Bar.BindingSource = Bnd_Aux
             dgv_Sistema.DataSource = Bnd_Aux
 
-            If dgv_Pesquisa.RowCount = 0 Then
+            If dgv_Sistema.RowCount = 0 Then
                 MsgBox("Não foram encontrados registros com divergência.", MsgBoxStyle.Information, My.Application.Info.Title)
             Else
                 dgv_Sistema.Focus()
@@ -227,11 +227,12 @@ Partial Public Class frm_Auditoria_MFD
     End Sub
 
     ''' <summary>
-    ''' linha must be a valid row index of dgv_Sistema. An index out of range is reported through
-    ''' Trata_Erros.
+    ''' linha must be a valid row index of dgv_Sistema. With no system row nothing is looked up;
+    ''' another index out of range is reported through Trata_Erros.
     ''' </summary>
     Private Sub Pesquisar_Itens_Sistema(ByRef linha As Integer)
         Try
+            If dgv_Sistema.RowCount = 0 Then Exit Sub
             Dim WhereCmd As String
             Dim Cmd_Select As String
             Dim DtSet_Aux As DataSet = New DataSet
