@@ -168,6 +168,8 @@ Partial Public Class frm_Auditoria_MFD
                         cmd = Nothing
                     Else
                         MsgBox(String.Format("Vendedor padrão do cliente {0} não informado, cadastre em Faturamento -> Cadastros -> Clientes.", Cd_Cliente), MsgBoxStyle.Information, "Atenção")
+                        .Close()
+                        Call Loading_Fim(False)
                         Exit Sub
                     End If
 
@@ -222,7 +224,7 @@ Partial Public Class frm_Auditoria_MFD
     Private Sub dgv_Pesquisa_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgv_Pesquisa.CellContentClick
         ' Only a button cell showing "INSERIR" starts an insert; clicks on other cells or captions
         ' do nothing but reset the status text.
-        If dgv_Pesquisa.Columns(e.ColumnIndex).Name = "btnInserir" AndAlso dgv_Pesquisa.Rows(e.RowIndex).Cells("btnInserir").Value = "INSERIR" Then
+        If e.RowIndex >= 0 AndAlso dgv_Pesquisa.Columns(e.ColumnIndex).Name = "btnInserir" AndAlso dgv_Pesquisa.Rows(e.RowIndex).Cells("btnInserir").Value = "INSERIR" Then
             Call Inserir_Cupom_Sistema(dgv_Pesquisa.Rows(e.RowIndex).Cells("NR_CUPOM").Value)
             Pesquisar()
         End If
@@ -328,7 +330,7 @@ Partial Public Class frm_Auditoria_MFD
             End If
 
             ' Only the date part of the system value is compared here.
-            If dgv_Pesquisa.Rows(linhaEcf).Cells("DT_CUPOM_FISCAL").Value = dgv_Sistema.Rows(linhaSistema).Cells("DT_CUPOM_FISCAL_S").Value Then
+            If dgv_Pesquisa.Rows(linhaEcf).Cells("DT_CUPOM_FISCAL").Value <> CDate(dgv_Sistema.Rows(linhaSistema).Cells("DT_CUPOM_FISCAL_S").Value).Date Then
                 dgv_Sistema.Rows(linhaSistema).Cells("DT_CUPOM_FISCAL_S").Style.BackColor = Color.Red
             End If
 
