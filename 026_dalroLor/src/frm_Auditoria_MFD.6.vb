@@ -183,6 +183,7 @@ Partial Public Class frm_Auditoria_MFD
                         End If
                     Else
                         MsgBox(String.Format("Verifique a natureza do produto {0}, impossível continuar.", TbItemECF!CD_MATERIAL), MsgBoxStyle.Information, "Atenção")
+                        .Close()
                         Exit Sub
                     End If
 
