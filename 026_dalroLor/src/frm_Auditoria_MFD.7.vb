@@ -169,7 +169,6 @@ Partial Public Class frm_Auditoria_MFD
                                     If CDbl(Vl_Total_CTB_Servico) > 0 Then
                                         Vl_Total_CTB_Servico = CDbl(Vl_Total_CTB_Servico)
 
-                                        Vl_Total_CTB_Servico = CDbl(Vl_Total) * CDbl(Vl_Total_CTB_Servico)
                                         'INSERI OS LANÇAMENTOS REFERENTE A CONTA DE SERVIÇO 
 
                                         cnBanco.Execute("INSERT INTO DBO.TBL_FINANCEIRO_CONTA_CORRENTE_LANCAMENTOS_DIARIOS " & _
@@ -230,8 +229,6 @@ Partial Public Class frm_Auditoria_MFD
                                     If CDbl(Vl_Total_CTB_Material) > 0 Then
                                         Vl_Total_CTB_Material = CDbl(Vl_Total_CTB_Material)
 
-                                        Vl_Total_CTB_Material = CDbl(Vl_Total) * CDbl(Vl_Total_CTB_Material)
-
                                         'INSERI OS LANÇAMENTOS REFERENTE A CONTA DE MATERIAL 
 
                                         cnBanco.Execute("INSERT INTO DBO.TBL_FINANCEIRO_CONTA_CORRENTE_LANCAMENTOS_DIARIOS " & _
@@ -283,6 +280,7 @@ Partial Public Class frm_Auditoria_MFD
                                         Gera_Desdobramento_Automatico(Me, CInt(Cd_Lancamento_Atual))
                                     End If
                                 End If
+                                .Close()
                             End With
                         Else
                             ' When no numeric service account is set, a single entry on
@@ -391,6 +389,18 @@ Partial Public Class frm_Auditoria_MFD
                             End If
                         End If
 
+                        'VALIDA SE NO DOCUMENTO NÃO ESTA SEM VALOR
+                        Dim Documento_Sem_Valor As Double = CDbl(Vl_Total)
+
+                        ' This check comes before the title insert, so a zero total writes no
+                        ' title. Exit Sub skips the "Pronto." status.
+                        If Documento_Sem_Valor = 0 Then
+                            MsgBox("VALOR TOTAL IGUAL A ZERO.", MsgBoxStyle.Critical, My.Application.Info.Title)
+                            .Close()
+                            Rst_Confg_FPG = Nothing
+                            Exit Sub
+                        End If
+
                         Dim Data As DateTime
                         'VARIAVEL ONDE VAI LEVAR A NOVA DATA DE VENCIMENTO
                         Dim Dt_Prox_Envio As DateTime
@@ -415,8 +425,8 @@ Partial Public Class frm_Auditoria_MFD
                             .Open(Frases_Sql_Confg_FPG, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockPessimistic)
                             Frases_Sql_Confg_FPG = String.Empty
                             ' When the view has no row for this sale, no title is added and
-                            ' Cd_Lancamento_Contas_Receber stays 0. The steps below still run with
-                            ' that 0.
+                            ' Cd_Lancamento_Contas_Receber stays 0. The credit limit and the
+                            ' instalments below are skipped for that 0.
                             If .RecordCount > 0 Then
                                 Dim Contas_Receber_Diretos As New ADODB.RecordsetClass
 
@@ -491,26 +501,18 @@ Partial Public Class frm_Auditoria_MFD
                                     .Close()
                                 End With
 
-                                ' Closed only when the view returned a row.
+                                ' Closed here when the view returned a row, otherwise in the Else.
+                                Rst_Carteira.Close()
+                                Rst_Carteira = Nothing
+                            Else
                                 Rst_Carteira.Close()
                                 Rst_Carteira = Nothing
                             End If
                         End With
 
-                        'VALIDA SE NO DOCUMENTO NÃO ESTA SEM VALOR
-                        Dim Documento_Sem_Valor As Double = CDbl(Vl_Total)
-
-                        ' This check comes after the title insert, so a zero total leaves the
-                        ' title without instalments. Exit Sub also skips closing Rst_Confg_FPG and
-                        ' the "Pronto." status.
-                        If Documento_Sem_Valor = 0 Then
-                            MsgBox("VALOR TOTAL IGUAL A ZERO.", MsgBoxStyle.Critical, My.Application.Info.Title)
-                            Exit Sub
-                        End If
-
-                        ' Cd_Lancamento_Contas_Receber is a Long, so IsNumeric is always True here
-                        ' and the procedure runs every time.
-                        If IsNumeric(Cd_Lancamento_Contas_Receber) Then
+                        ' Runs only when a title was written; Cd_Lancamento_Contas_Receber is 0
+                        ' otherwise.
+                        If Cd_Lancamento_Contas_Receber > 0 Then
                             Bd_Msg = "Aguarde... Gerando Limite De Crédito."
                             Atualizar_Menu_Status(Bd_Msg)
                             ' Cd_Cliente here is the buyer or, after the TEF branches, the card
@@ -585,7 +587,7 @@ Partial Public Class frm_Auditoria_MFD
                             Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst_Cr_Parcelas, Frases_Sql_Cr_Parcelas)
 
                             Frases_Sql_Cr_Parcelas = String.Empty
-                            If .RecordCount > 0 Then
+                            If .RecordCount > 0 AndAlso Cd_Lancamento_Contas_Receber > 0 Then
                                 Dim Parcela_Soma As Double = 0
 
                                 ' A negative total leaves Parcela_Soma at 0. So does a total too
@@ -682,13 +684,13 @@ Partial Public Class frm_Auditoria_MFD
                                                     If CDbl(Nr_Padrao_Dia_Vencimento) > 0 Then
                                                         If CDate(Dt_Prox_Envio).Month = 2 Then
                                                             'se Nr_Padrao_Dia_Vencimento for maior que o ultimo dia do mes, então o sistema altera para 28 ou 29 ou 30 ou 31,depende do mes.
-                                                            Dt_Prox_Envio = "28" & "/" & CStr(CDate(Dt_Prox_Envio).Month()) & "/" & CStr(CDate(Dt_Prox_Envio).Year())
+                                                            Dt_Prox_Envio = CStr(Math.Min(CInt(CDbl(Nr_Padrao_Dia_Vencimento)), System.DateTime.DaysInMonth(CDate(Dt_Prox_Envio).Year(), 2))) & "/" & CStr(CDate(Dt_Prox_Envio).Month()) & "/" & CStr(CDate(Dt_Prox_Envio).Year())
                                                         Else
                                                             ' Keeps the month and year of the shifted date and
                                                             ' replaces the day with the form's default day.
                                                             ' Example: 09/04 with default day 15 becomes 15/04.
-                                                            ' Every February date gets day 28 whatever the
-                                                            ' default. The text is built day first and converted
+                                                            ' A February date keeps the default day up to the
+                                                            ' month's last day. The text is built day first and converted
                                                             ' back to DateTime, so it needs a day/month/year
                                                             ' culture.
                                                             Dt_Prox_Envio = Format(CDbl(Nr_Padrao_Dia_Vencimento), "00") & "/" & Format(CDbl(CDate(Dt_Prox_Envio).Month()), "00") & "/" & Format(CDbl(CDate(Dt_Prox_Envio).Year()), "0000")
@@ -1230,7 +1232,7 @@ Partial Public Class frm_Auditoria_MFD
                         End With
                     End If
                 End If
-                ' Skipped when the zero-total Exit Sub runs.
+                ' The zero-total Exit Sub closes it before leaving.
                 .Close()
                 Rst_Confg_FPG = Nothing
             End With
