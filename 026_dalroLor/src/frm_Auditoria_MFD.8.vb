@@ -106,6 +106,7 @@ Partial Public Class frm_Auditoria_MFD
                 If IsNumeric(db.Fields("CD_HISTORICO_TARIFA_TEF").Value) = True Then Cod_Historico_Tarifa_TEF = db.Fields("CD_HISTORICO_TARIFA_TEF").Value
             End If
 
+            Fechar_Recordset(db)
             db = Nothing
 
         Catch ex As Exception
