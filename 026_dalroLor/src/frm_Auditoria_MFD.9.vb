@@ -6,8 +6,8 @@ Partial Public Class frm_Auditoria_MFD
 #Region " Rotinas do Programa "
 
     Private Sub Get_Comissoes_Vendedor(ByVal Codigo_Pdv As String, ByVal Cd_Vendedor As String)
+        Dim Rst_Comissao, Rst_Itens_Cupom As Recordset
         Try
-            Dim Rst_Comissao, Rst_Itens_Cupom As Recordset
             Dim strSQL As String
             Dim MyMensagem As String = "Aguarde... Pesquisando Comissão Vendedor."
 
@@ -101,6 +101,9 @@ DeadLock:
             Rst_Comissao = Nothing
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+        Finally
+            Fechar_Recordset(Rst_Itens_Cupom)
+            Fechar_Recordset(Rst_Comissao)
         End Try
     End Sub
 
