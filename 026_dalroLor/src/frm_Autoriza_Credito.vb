@@ -102,12 +102,14 @@ Public Class frm_Autoriza_Credito
     Private Sub frm_Autoriza_Credito_Shown(sender As Object, e As System.EventArgs) Handles Me.Shown
 
         X_Autorizou_Credito = False
+        Cod_Usuario_Autorizou_Desconto = String.Empty
 
     End Sub
 
     Private Sub cmd_Cancelar_Click(sender As System.Object, e As System.EventArgs) Handles cmd_Cancelar.Click
 
         X_Autorizou_Credito = False
+        Cod_Usuario_Autorizou_Desconto = String.Empty
         Me.Close()
 
     End Sub
@@ -896,6 +898,8 @@ Public Class frm_Autoriza_Credito
                                         Call MsgBox("Valor do Desconto Superior ao Limite Configurado para o Usuário!", CType(MsgBoxStyle.Exclamation + MsgBoxStyle.ApplicationModal + MsgBoxStyle.OkOnly, MsgBoxStyle), My.Application.Info.Title)
                                         ' Leaves with X_Autorizou_Credito still False from the
                                         ' reset, and the form stays open.
+                                        .Close()
+                                        Rst = Nothing
                                         Exit Sub
 
                                     End If
@@ -907,6 +911,8 @@ Public Class frm_Autoriza_Credito
                                         If CDbl(frm_Financeiro_Baixa_Titulos_Baixa.txt_VlDesconto.Text) > CDbl(.Fields("VL_MAXIMO_DESCONTO_FINANCEIRO").Value) Then
 
                                             Call MsgBox("Valor do Desconto Superior ao Limite Configurado para o Usuário!", CType(MsgBoxStyle.Exclamation + MsgBoxStyle.ApplicationModal + MsgBoxStyle.OkOnly, MsgBoxStyle), My.Application.Info.Title)
+                                            .Close()
+                                            Rst = Nothing
                                             Exit Sub
 
                                         End If
@@ -923,6 +929,8 @@ Public Class frm_Autoriza_Credito
                                     If CDbl(frm_Financeiro_Baixa_Titulos_Baixa.txt_VlDesconto.Text) > CDbl(.Fields("VL_MAXIMO_DESCONTO_FINANCEIRO").Value) Then
 
                                         Call MsgBox("Valor do Desconto Superior ao Limite Configurado para o Usuário!", CType(MsgBoxStyle.Exclamation + MsgBoxStyle.ApplicationModal + MsgBoxStyle.OkOnly, MsgBoxStyle), My.Application.Info.Title)
+                                        .Close()
+                                        Rst = Nothing
                                         Exit Sub
 
                                     End If
@@ -965,7 +973,8 @@ Public Class frm_Autoriza_Credito
 
                                     Call MsgBox("Valor do Desconto Superior ao Limite Configurado para o Usuário!", CType(MsgBoxStyle.Exclamation + MsgBoxStyle.ApplicationModal + MsgBoxStyle.OkOnly, MsgBoxStyle), My.Application.Info.Title)
                                     X_Autorizou_Credito = False
-
+                                    .Close()
+                                    Rst = Nothing
                                     Exit Sub
                                 End If
 
@@ -974,6 +983,8 @@ Public Class frm_Autoriza_Credito
 
                                         Call MsgBox("Valor do Desconto Superior ao Limite Configurado para o Usuário!", MsgBoxStyle.Exclamation + MsgBoxStyle.ApplicationModal + MsgBoxStyle.OkOnly, My.Application.Info.Title)
                                         X_Autorizou_Credito = False
+                                        .Close()
+                                        Rst = Nothing
                                         Exit Sub
                                     End If
                                 End If
@@ -1228,6 +1239,8 @@ Public Class frm_Autoriza_Credito
                         ' integers for Convert.ToInt32.
                         If Not String.IsNullOrEmpty(frm_Compras_Ordem_Compra.txt_Departamento.Text) AndAlso _departamentoServico.BuscarListaDetalhamento(Convert.ToInt32(frm_Compras_Ordem_Compra.txt_Departamento.Text)).Count > 0 Then
                             If Not _ordemCompraServico.AutorizarOrdemCompraComControleSaldoDepartamento(_usuarioEscolhido, System.Convert.ToInt32(frm_Compras_Ordem_Compra.lbl_Cod.Text), System.Convert.ToInt32(frm_Compras_Ordem_Compra.txt_Departamento.Text), CType(FormatNumber(frm_Compras_Ordem_Compra.ed_VlTotal.Text), Decimal)) Then
+                                .Close()
+                                Rst = Nothing
                                 Exit Sub
                             End If
                         Else
@@ -1237,6 +1250,8 @@ Public Class frm_Autoriza_Credito
                             ' Unlike the discount caps, a user value limit of zero here refuses
                             ' every order.
                             If Not ValidarValorAutorizacaoOrdemCompra(_usuarioEscolhido.ValorOrdemCompra) Then
+                                .Close()
+                                Rst = Nothing
                                 Exit Sub
                             End If
 
@@ -1281,6 +1296,8 @@ Public Class frm_Autoriza_Credito
                                     Call MsgBox("Valor das Ordens de Compras Superior ao Limite da Cota Mensal Permitida para o Usuário Atual!" & vbCrLf &
                                                 "Cota Máxima Permitida para o Usuário: " & Format(CDbl(X_Cota), "Standard") & vbCrLf &
                                                 "Valor Total das Ordens de Compras: " & Format(CDbl(X_Valor_Ordem), "Standard"), CType(MsgBoxStyle.Exclamation + MsgBoxStyle.ApplicationModal + MsgBoxStyle.OkOnly, MsgBoxStyle), My.Application.Info.Title)
+                                    .Close()
+                                    Rst = Nothing
                                     Exit Sub
 
                                 End If
@@ -1516,7 +1533,7 @@ Public Class frm_Autoriza_Credito
                                                   "DT_AUTORIZACAO = GETDATE() " &
                                                   "WHERE CD_ORCAMENTO = " & NumeroSql(frm_Orcamentos.lbl_Cod.Text))
 
-                        GravarMD5(String.Format("CD_ORCAMENTO = {0}", frm_Orcamentos_Itens.ed_Orcamento.Text), "TBL_ORCAMENTOS", "")
+                        GravarMD5(String.Format("CD_ORCAMENTO = {0}", NumeroSql(frm_Orcamentos.lbl_Cod.Text)), "TBL_ORCAMENTOS", "")
 
                     Case "frm_Orcamentos_Balcao_Desconto",
                          "frm_Orcamentos_Balcao_Desconto_Maximo_Cabecalho",
