@@ -101,6 +101,7 @@ Partial Public Class frm_Avaliacao_Mercado
             lkb_Concorrente4.Enabled = True
             lkb_Concorrente5.Enabled = True
 
+            Call Loading_Fim(False)
 
             frm_Principal.st_Status.Text = "Pronto."
 
