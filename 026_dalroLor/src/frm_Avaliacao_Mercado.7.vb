@@ -3,6 +3,8 @@ Imports ADODB
 Partial Public Class frm_Avaliacao_Mercado
     Inherits System.Windows.Forms.Form
 
+    Private Vl_Medio_Mercado_Atual As Double
+
     ''' <summary>
     ''' Shows each competitor's percentage difference, the average market price, our price rank and
     ''' the margins over average cost. Every value box must hold numeric text; empty or non-numeric
@@ -65,6 +67,8 @@ Partial Public Class frm_Avaliacao_Mercado
                     End If
                 End If
 
+            Else
+                lbl_Result_Conc_1.Text = String.Empty
             End If
 
             If txt_VlUnit_Concorrente2.Text > 0 Then
@@ -91,6 +95,8 @@ Partial Public Class frm_Avaliacao_Mercado
                         MELHOR_PRECO_CONCORRENTE = txt_VlUnit_Concorrente2.Text
                     End If
                 End If
+            Else
+                lbl_Result_Conc_2.Text = String.Empty
             End If
 
             If txt_VlUnit_Concorrente3.Text > 0 Then
@@ -117,6 +123,8 @@ Partial Public Class frm_Avaliacao_Mercado
                         MELHOR_PRECO_CONCORRENTE = txt_VlUnit_Concorrente3.Text
                     End If
                 End If
+            Else
+                lbl_Result_Conc_3.Text = String.Empty
             End If
 
             If txt_VlUnit_Concorrente4.Text > 0 Then
@@ -143,6 +151,8 @@ Partial Public Class frm_Avaliacao_Mercado
                         MELHOR_PRECO_CONCORRENTE = txt_VlUnit_Concorrente4.Text
                     End If
                 End If
+            Else
+                lbl_Result_Conc_4.Text = String.Empty
             End If
 
             If txt_VlUnit_Concorrente5.Text > 0 Then
@@ -169,11 +179,14 @@ Partial Public Class frm_Avaliacao_Mercado
                         MELHOR_PRECO_CONCORRENTE = txt_VlUnit_Concorrente5.Text
                     End If
                 End If
+            Else
+                lbl_Result_Conc_5.Text = String.Empty
             End If
 
             ' With no competitor above zero this is 0 / 0 on Doubles. That gives NaN instead of an
             ' error, and Carrega_Temporaria replaces NaN with 0.
             VL_MEDIO_MERCADO = SOMA_PRECO / QTD_CONCORRENTE
+            Vl_Medio_Mercado_Atual = CDbl(SOMA_PRECO) / CDbl(QTD_CONCORRENTE)
 
             lbl_Vl_Medio_Mercado.Text = "Valor Médio de Mercado - R$ " & Format(VL_MEDIO_MERCADO, "standard")
 
@@ -188,6 +201,10 @@ Partial Public Class frm_Avaliacao_Mercado
                 lbl_Vl_Custo_Medio_Menor.Text = "% Margem Sobre o Custo Médio ao Vender Pelo Menor Valor Mercado: " & Format(Vl_Margem_Menor, "standard") & " %"
                 lbl_Vl_Custo_Medio_Maior.Text = "% Margem Sobre o Custo Médio ao Vender Pelo Maior Valor Mercado: " & Format(Vl_Margem_Maior, "standard") & " %"
                 lbl_Vl_Custo_Medio_Medio.Text = "% Margem Sobre o Custo Médio ao Vender Pelo Valor Médio Mercado: " & Format(Vl_Margem_Custo_Medio, "standard") & " %"
+            Else
+                lbl_Vl_Custo_Medio_Menor.Text = String.Empty
+                lbl_Vl_Custo_Medio_Maior.Text = String.Empty
+                lbl_Vl_Custo_Medio_Medio.Text = String.Empty
             End If
 
         Catch ex As Exception
@@ -244,7 +261,7 @@ Partial Public Class frm_Avaliacao_Mercado
                                 "                      PC_CUSTO_MEDIO_CUSTO_MEDIO, " &
                                 "              NR_POSICAO) " &
                                 "SELECT                             " & Codigo_Usuario & ", CD_ID, " & _
-                                "       CD_MATERIAL, DS_MATERIAL, VL_VENDA, VL_MINIMO_VENDA, VL_CUSTO_MEDIO, VL_CUSTO_REPOSICAO, DT_AVALIACAO, CD_AVALIADOR, DS_AVALIADOR, DS_OBS, CD_CONCORRENTE, DS_CONCORRENTE, VL_VENDA_CONCORRENTE, " & CDbl(txt_VlCustoMedio.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & ", " & Replace(Vl_Margem_Menor, ",", ".") & ", " & Replace(Vl_Margem_Maior, ",", ".") & ", " & Replace(Vl_Margem_Custo_Medio, ",", ".") & ", " & Posicao & " " &
+                                "       CD_MATERIAL, DS_MATERIAL, VL_VENDA, VL_MINIMO_VENDA, VL_CUSTO_MEDIO, VL_CUSTO_REPOSICAO, DT_AVALIACAO, CD_AVALIADOR, DS_AVALIADOR, DS_OBS, CD_CONCORRENTE, DS_CONCORRENTE, VL_VENDA_CONCORRENTE, " & If(Double.IsNaN(Vl_Medio_Mercado_Atual), 0.0, Vl_Medio_Mercado_Atual).ToString(System.Globalization.CultureInfo.InvariantCulture) & ", " & Replace(Vl_Margem_Menor, ",", ".") & ", " & Replace(Vl_Margem_Maior, ",", ".") & ", " & Replace(Vl_Margem_Custo_Medio, ",", ".") & ", " & Posicao & " " &
                                 "FROM SEL_AVALIACAO_MERCADO_TMP " &
                                 "WHERE CD_ID = " & lbl_Cod.Text & " " &
                                 "ORDER BY VL_VENDA_CONCORRENTE")
