@@ -89,20 +89,22 @@ Partial Public Class frm_Aviso_Estoque_Minimo
 
             For Linha As Integer = 0 To dgv_Pesquisa_Minimo_Filial.RowCount - 1
 
-                ' The dates are only overwritten when the cell holds a valid date and are not
-                ' cleared for each row. A row with an empty or invalid date reuses the last valid
-                ' date from an earlier row.
+                ' The dates are cleared for each row and only filled when the cell holds a valid
+                ' date. A row with an empty or invalid date is written with NULL.
+                Ds_Dt_Inicio_Minimo_Filial = ""
+                Ds_Dt_Fim_Minimo_Filial = ""
+
                 If IsDate(dgv_Pesquisa_Minimo_Filial.Rows(Linha).Cells("DT_INICIO").Value) Then
 
-                    ' The value reaches SQL as quoted text in the form the cell's value converts
-                    ' to. How the server reads it depends on its date settings.
-                    Ds_Dt_Inicio_Minimo_Filial = dgv_Pesquisa_Minimo_Filial.Rows(Linha).Cells("DT_INICIO").Value
+                    ' The value reaches SQL as quoted text in the yyyyMMdd HH:mm:ss form, which
+                    ' the server reads the same way whatever its date settings.
+                    Ds_Dt_Inicio_Minimo_Filial = CDate(dgv_Pesquisa_Minimo_Filial.Rows(Linha).Cells("DT_INICIO").Value).ToString("yyyyMMdd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture)
 
                 End If
 
                 If IsDate(dgv_Pesquisa_Minimo_Filial.Rows(Linha).Cells("DT_FIM").Value) Then
 
-                    Ds_Dt_Fim_Minimo_Filial = dgv_Pesquisa_Minimo_Filial.Rows(Linha).Cells("DT_FIM").Value
+                    Ds_Dt_Fim_Minimo_Filial = CDate(dgv_Pesquisa_Minimo_Filial.Rows(Linha).Cells("DT_FIM").Value).ToString("yyyyMMdd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture)
 
                 End If
 
