@@ -191,6 +191,7 @@ Partial Public Class frm_Aviso_Estoque_Minimo
             Dim Nr_Indice_Filial As Long = 1
 
             If dgv_Pesquisa_Minimo_Filial.RowCount > 1 Then
+                Bs_Pesquisa_Filial.RemoveSort()
                 For I = 0 To dgv_Pesquisa_Minimo_Filial.RowCount - 1
                     If dgv_Pesquisa_Minimo_Filial.Rows(I).Cells("CD_FILIAL_POR_FILIAL").Value <> Codigo_Filial Then
                         If dgv_Pesquisa_Minimo_Filial.Rows(I).Cells("NR_CPFCNPJ_FILIAL").Value.ToString.IndexOf("/0001") >= 0 Then
@@ -204,8 +205,8 @@ Partial Public Class frm_Aviso_Estoque_Minimo
                         dgv_Pesquisa_Minimo_Filial.Rows(I).Cells("NR_INDICE_FILIAL").Value = -2
                     End If
 
-                    Bs_Pesquisa_Filial.Sort = "NR_INDICE_FILIAL ASC"
                 Next
+                Bs_Pesquisa_Filial.Sort = "NR_INDICE_FILIAL ASC"
             End If
 
             Str_Where = String.Empty
@@ -433,7 +434,7 @@ Partial Public Class frm_Aviso_Estoque_Minimo
         Try
             Select Case cmb_Campos.SelectedIndex
                 ' Product code is compared exactly, so the match method does not apply to it.
-                Case 0, 3
+                Case 0
                     cmb_Metodo.Enabled = False
                 Case Else
                     cmb_Metodo.Enabled = True
