@@ -12,6 +12,7 @@ Partial Public Class frm_Aviso_Estoque_Minimo
         If MsgBox("Confirma Gerar Cotação dos Itens Selecionados?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = MsgBoxResult.No Then
             Exit Function
         End If
+        Codigo_Pesquisado = 0
 
         For Each dadosCotacao As EstoqueMinimoItem In listaDadosCotacao
 
@@ -73,8 +74,7 @@ Partial Public Class frm_Aviso_Estoque_Minimo
         Next
 
         ' Only the last created document is opened, even when several were generated. With an
-        ' empty list the loop does nothing, and opening depends only on the current
-        ' Codigo_Pesquisado.
+        ' empty list the loop does nothing, and nothing is opened.
         If Codigo_Pesquisado > 0 Then
             frm_Nome = "CHAMOU_CADASTRO"
             ' An instance still alive is disposed first, so the form is created again rather than
@@ -176,6 +176,7 @@ Partial Public Class frm_Aviso_Estoque_Minimo
         If MsgBox("Confirma Gerar Ordem de Compra dos Itens Selecionados?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = MsgBoxResult.No Then
             Exit Function
         End If
+        Codigo_Pesquisado = 0
 
         For Each dadosCotacao As EstoqueMinimoItem In listaDadosCotacao
 
@@ -344,7 +345,7 @@ Partial Public Class frm_Aviso_Estoque_Minimo
                 Else
                     ' An end date before the start date is only flagged. Validation is not
                     ' cancelled, so focus can still leave the field.
-                    If CDate(txt_DtFim.Text) < CDate(txt_DtInicio.Text) Then
+                    If IsDate(txt_DtInicio.Text) AndAlso CDate(txt_DtFim.Text) < CDate(txt_DtInicio.Text) Then
                         Provider_Erro(frm_Principal.ErrorProvider, txt_DtFim, "A Data Final deve ser Maior que a Data Inicial.", MiddleLeft)
                     Else
                         Provider_Erro(frm_Principal.ErrorProvider, txt_DtInicio, "", MiddleLeft)
@@ -434,9 +435,11 @@ Partial Public Class frm_Aviso_Estoque_Minimo
         ' The match is limited to the current company, so the same branch code in another company
         ' is not picked.
         Dim fil = _contexto.BuscarTodosRegistros(Of Filial)(Function(x) x.Codigo = CDbl(txt_Filial.Text) AndAlso x.CodigoEmpresa = Codigo_Empresa).FirstOrDefault
+        frm_Principal.st_Status.Text = "Pronto."
 
         If fil Is Nothing Then
-            ' The label is not cleared here, so it keeps whatever description it showed before.
+            ' The label is cleared here, so no earlier description remains beside the invalid code.
+            lbl_Filial.Text = ""
             Provider_Erro(frm_Principal.ErrorProvider, txt_Filial, "Nenhuma Filial com este Código", MiddleLeft)
             Exit Sub
         End If
