@@ -164,9 +164,8 @@ Public Class frm_Backup
                     Exit Sub
                 End If
 
-                ' Only the last three characters are compared, and case matters. A name ending in
-                ' "BAK" is rejected.
-                If Trim(Microsoft.VisualBasic.Strings.Right(ed_Arquivo.Text, 3)) <> "bak" Then
+                ' Only the last three characters are compared, ignoring case.
+                If LCase(Trim(Microsoft.VisualBasic.Strings.Right(ed_Arquivo.Text, 3))) <> "bak" Then
                     MsgBox("O Arquivo de Backup não é Válido.", vbCritical + vbOKOnly, My.Application.Info.Title)
                     Exit Sub
                 End If
@@ -178,9 +177,9 @@ Public Class frm_Backup
                 Call Application.DoEvents()
 
                 ' The safety copy is always taken before the restore, in the application's Backup
-                ' folder. Its name is built from the current date and time, with no extension
-                ' added.
-                Call ConexaoBd.CnBanco.Execute("BACKUP DATABASE [" & CType(ConexaoBd.CnBanco, ADODB.Connection).DefaultDatabase() & "] TO DISK ='" & My.Application.Info.DirectoryPath & "\Database\Backup\" & "Backup_" & Replace(DateString, "/", "") & "_" & Replace(TimeString, ":", "-") & "' WITH COPY_ONLY")
+                ' folder. Its name is built from the current date and time, with the ".bak"
+                ' extension added.
+                Call ConexaoBd.CnBanco.Execute("BACKUP DATABASE [" & CType(ConexaoBd.CnBanco, ADODB.Connection).DefaultDatabase() & "] TO DISK ='" & My.Application.Info.DirectoryPath & "\Database\Backup\" & "Backup_" & Replace(DateString, "/", "") & "_" & Replace(TimeString, ":", "-") & ".bak' WITH COPY_ONLY")
 
                 ' Closing all connections with the database, then restore it from a full backup
                 frm_Principal.st_Status.Text = "Aguarde... Restaurando Banco de Dados."
