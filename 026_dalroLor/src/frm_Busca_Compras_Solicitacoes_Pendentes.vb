@@ -23,7 +23,7 @@ Public Class frm_Busca_Compras_Solicitacoes_Pendentes
             ' The list is reloaded only when the count of pending requests differs from the number
             ' of rows shown. If one request is added and another closed between ticks, the count
             ' stays the same and the grid is not refreshed.
-            If Busca_Count("TBL_COMPRAS_SOLICITACAO", "(CD_SOLICITACAO > 0) AND (CD_STATUS  = 1)") = dgv_Pesquisa.RowCount Then Exit Sub
+            If Busca_Count("SEL_COMPRAS_SOLICITACAO", "(CD_SOLICITACAO > 0) AND (CD_STATUS  = 1)" & ValidarConfiguracaoUsuarioComprasVisualizacaoLancamentosOutrosUsuarios()) = dgv_Pesquisa.RowCount Then Exit Sub
 
             Dim Ds As New DataSet
             Dim Bs As New BindingSource
@@ -31,7 +31,7 @@ Public Class frm_Busca_Compras_Solicitacoes_Pendentes
 
             Filtro = "(CD_SOLICITACAO > 0) AND (CD_STATUS  = 1)"
 
-            ' The user's visibility setting is appended to the filter here. It is not part of the
+            ' The user's visibility setting is appended to the filter here. It is also part of the
             ' condition passed to Busca_Count above.
             Filtro &= ValidarConfiguracaoUsuarioComprasVisualizacaoLancamentosOutrosUsuarios()
 
