@@ -470,7 +470,7 @@ Public Class frm_Busca_Compras_Solicitacoes_Transferencias_Pendentes
                 If Not X_Conferido Then
 
                     ' No is the default button, so pressing Enter does not open the conference.
-                    If MsgBox($"Produtos da solicitação de transferência não conferidos!{vbNewLine}Realizar conferência dos produtos agora?", vbQuestion + vbCritical + vbYesNo + vbDefaultButton2, My.Application.Info.Title) <> vbYes Then
+                    If MsgBox($"Produtos da solicitação de transferência não conferidos!{vbNewLine}Realizar conferência dos produtos agora?", vbQuestion + vbYesNo + vbDefaultButton2, My.Application.Info.Title) <> vbYes Then
                         Return False
                     End If
 
