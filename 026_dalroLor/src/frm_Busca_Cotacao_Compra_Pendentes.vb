@@ -24,9 +24,9 @@ Public Class frm_Busca_Cotacao_Compra_Pendentes
     Private Sub Pesquisar()
         Try
             ' The reload is skipped while the pending count equals the rows on screen, so ticks in
-            ' X_AUTORIZAR survive timer refreshes. The count has no CD_FILIAL filter, unlike the
+            ' X_AUTORIZAR survive timer refreshes. The count uses the same CD_FILIAL filter as the
             ' query below.
-            If Busca_Count("TBL_COMPRAS_COTACAO", "(CD_COTACAO > 0) AND (CD_STATUS  = 1) AND (CD_USUARIO_AUTORIZOU IS NULL)") = Me.dgv_Pesquisa.RowCount Then
+            If Busca_Count("TBL_COMPRAS_COTACAO", "(CD_COTACAO > 0) AND (CD_STATUS  = 1) AND (CD_USUARIO_AUTORIZOU IS NULL) AND (CD_FILIAL = " & Codigo_Filial & ")") = Me.dgv_Pesquisa.RowCount Then
                 Exit Sub
             End If
 
@@ -77,6 +77,7 @@ Public Class frm_Busca_Cotacao_Compra_Pendentes
 
             ' SelectionChanged also fires while the grid is being bound or emptied.
             If Me.dgv_Pesquisa.RowCount <= 0 Then Exit Sub
+            If Me.dgv_Pesquisa.CurrentRow Is Nothing Then Exit Sub
             If frm_Chamou = "" Then
                 frm_Chamou = frm_Nome
             End If
@@ -244,9 +245,9 @@ Public Class frm_Busca_Cotacao_Compra_Pendentes
             End If
 
             If Nr_Segundos_Pesquisa > 0 Then
-                ' The setting is multiplied by 100 to give milliseconds, so 30 gives 3000 ms. When
+                ' The setting is multiplied by 1000 to give milliseconds, so 30 gives 30000 ms. When
                 ' the setting is 0 or absent, the designer's 10000 ms interval stays in effect.
-                Me.time_Pendencias.Interval = Nr_Segundos_Pesquisa * 100
+                Me.time_Pendencias.Interval = Nr_Segundos_Pesquisa * 1000
                 Me.time_Pendencias.Enabled = True
             End If
 
