@@ -19,11 +19,11 @@ Partial Public Class frm_Busca_Dados_SEFAZ
     ''' filled. Any exception is reported through Trata_Erros and the window stays open.
     ''' </summary>
     Private Sub Importar_Dados()
+        Dim rsDados As Recordset = Nothing
         Try
             Dim fr As HtmlWindow
             Dim rsCidade As Recordset
             Dim StSql As String
-            Dim rsDados As Recordset
             Dim rsAtividadeFederal As Recordset
             Dim DadosEntidade As New entidade
             'Frame central, listando as infomações do cliente
@@ -591,6 +591,8 @@ Partial Public Class frm_Busca_Dados_SEFAZ
             Me.Close()
         Catch ex As Exception
             Procedures.Trata_Erros($"{ex.Message}{vbNewLine}Natureza do Evento: {MethodBase.GetCurrentMethod().Name}", Me.Name, Nothing)
+            If rsDados IsNot Nothing AndAlso rsDados.State = ObjectStateEnum.adStateOpen AndAlso rsDados.EditMode <> EditModeEnum.adEditNone Then rsDados.CancelUpdate()
+            Call Fechar_Recordset(rsDados)
         End Try
     End Sub
 
