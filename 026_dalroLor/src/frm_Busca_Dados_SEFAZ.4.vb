@@ -23,9 +23,9 @@ Partial Public Class frm_Busca_Dados_SEFAZ
         ' City code is copied as is, without collapsing spaces.
         If Trim(entidade.Cd_Cidade) <> "" Then frm_Fornecedor.txt_Cidade.Text = entidade.Cd_Cidade
         ' This must run before the UF line, which appends to the label, giving "Campinas/SP". If
-        ' the city name is blank, "/UF" is added to whatever the label already held.
+        ' the city name is blank, the label keeps its old text.
         If Trim(entidade.Ds_Cidade) <> "" Then frm_Fornecedor.lbl_Cidade.Text = entidade.Ds_Cidade
-        If Trim(entidade.Ds_UF) <> "" Then frm_Fornecedor.lbl_Cidade.Text &= "/" & entidade.Ds_UF
+        If Trim(entidade.Ds_Cidade) <> "" AndAlso Trim(entidade.Ds_UF) <> "" Then frm_Fornecedor.lbl_Cidade.Text &= "/" & entidade.Ds_UF
         If Trim(entidade.Cd_Atividade_Federal) <> "" Then frm_Fornecedor.txt_Atividade.Text = entidade.Cd_Atividade_Federal
         If Trim(entidade.Ds_Atividade_Federal) <> "" Then frm_Fornecedor.lbl_Atividade.Text = entidade.Ds_Atividade_Federal
         ' Assigned every time, with no blank check, unlike the text fields.
