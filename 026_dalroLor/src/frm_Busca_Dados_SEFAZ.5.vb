@@ -87,7 +87,7 @@ Partial Public Class frm_Busca_Dados_SEFAZ
             ' The focus and the script call run before imgSintegra is read, so the src is taken
             ' after the script has run.
             Me.navegador.Document.GetElementById("data[Sintegra1][CodImage]").InvokeMember("focus")
-            Me.navegador.Document.InvokeScript("apareceImg()")
+            Me.navegador.Document.InvokeScript("apareceImg")
 
             Dim imgsintegra As HtmlElement = navegador.Document.GetElementById("imgSintegra")
             If IsNothing(imgsintegra) = False Then
