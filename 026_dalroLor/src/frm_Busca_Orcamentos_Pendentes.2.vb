@@ -154,7 +154,7 @@ Partial Public Class frm_Busca_Orcamentos_Pendentes
 
                         Dim Cd_Status_Fluxogama As String = Busca_Campo_Tabela(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, "CD_STATUS", "TBL_EMPRESAS_FLUXOGRAMA_SITUACOES", "CD_EMPRESA = " & Codigo_Empresa & " AND CD_ITEM  = " & Cd_Item_Situacao, "", "")
 
-                        Filtro_Situacao = Filtro_Situacao & " AND DBO.SEL_ORCAMENTOS.CD_STATUS_SITUACAO <> " & Cd_Status_Fluxogama
+                        Filtro_Situacao = Filtro_Situacao & ") AND (DBO.SEL_ORCAMENTOS.CD_STATUS_SITUACAO <> " & Cd_Status_Fluxogama
                         Filtro_Situacao = Filtro_Situacao & ")"
                     Else
                         ' A user with no situation rows sees every quote that has a situation code
