@@ -290,7 +290,7 @@ Partial Public Class frm_Busca_Orcamentos_Pendentes
             If X_Habilitar_Filtro = False Then
 
                 If Nr_Segundos_Pesquisa > 0 Then
-                    Me.tim_Pesquisa.Interval = Nr_Segundos_Pesquisa * 100
+                    Me.tim_Pesquisa.Interval = Nr_Segundos_Pesquisa * 1000
                     Me.tim_Pesquisa.Enabled = True
                 End If
 
