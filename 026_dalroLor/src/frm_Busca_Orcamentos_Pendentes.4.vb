@@ -66,6 +66,8 @@ Partial Public Class frm_Busca_Orcamentos_Pendentes
                 dgv_Pesquisa.DataSource = Nothing
                 Call Pesquisar()
 
+            Else
+                Exit Sub
             End If
 
             Dim x_bindingsource As BindingSource = dgv_Pesquisa.DataSource
