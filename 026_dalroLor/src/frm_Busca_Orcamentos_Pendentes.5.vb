@@ -295,9 +295,8 @@ Partial Public Class frm_Busca_Orcamentos_Pendentes
 
                             frm_Principal.st_Status.Text = "Aguarde... Buscando Vendedor."
                             Application.DoEvents()
-                            ' The vendor is looked up by the running position Contador_Itens, not
-                            ' by this row's CD_ITEM.
-                            Codigo_Vendedor = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "CD_VENDEDOR", "TBL_ORCAMENTOS_ITENS", "CD_ORCAMENTO = " & dgv_Pesquisa.CurrentRow.Cells.Item("CD_ORCAMENTO").Value & " AND CD_ITEM = " & Contador_Itens, "", "")
+                            ' The vendor is looked up by this row's CD_ITEM.
+                            Codigo_Vendedor = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "CD_VENDEDOR", "TBL_ORCAMENTOS_ITENS", "CD_ORCAMENTO = " & dgv_Pesquisa.CurrentRow.Cells.Item("CD_ORCAMENTO").Value & " AND CD_ITEM = " & Rst.Fields.Item("CD_ITEM").Value, "", "")
 
                             frm_Principal.st_Status.Text = "Aguarde... Buscando Valores da Ficha Técnica."
                             Application.DoEvents()
@@ -385,16 +384,16 @@ Partial Public Class frm_Busca_Orcamentos_Pendentes
                             End If
                             ' Quantities are summed and unit prices averaged per material: rows of
                             ' 2 at 10,00 and 3 at 14,00 give 5 at 12,00.
-                            SQL = "SELECT CD_MATERIAL, SUM(NR_QUANTIDADE) AS NR_QUANTIDADE, SUM(VL_UNITARIO) / COUNT(CD_MATERIAL) AS VL_UNITARIO " &
+                            SQL = "SELECT CD_ITEM, CD_MATERIAL, SUM(NR_QUANTIDADE) OVER (PARTITION BY CD_MATERIAL) AS NR_QUANTIDADE, SUM(VL_UNITARIO) OVER (PARTITION BY CD_MATERIAL) / COUNT(CD_MATERIAL) OVER (PARTITION BY CD_MATERIAL) AS VL_UNITARIO " &
                                   "FROM DBO.SEL_NOTAS_FATURAMENTO_ITENS " &
                                   "WHERE (CD_LANCAMENTO = " & Codigo_Lancamento & ") " &
-                                  "GROUP BY CD_MATERIAL"
+                                  "ORDER BY CD_MATERIAL, CD_ITEM"
 
                             Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rst_Agrupar, SQL)
                             SQL = String.Empty
                             If .RecordCount Then
-                                ' Counts grouped rows from 1; the delete below uses this count as
-                                ' the CD_ITEM to remove.
+                                ' Counts rows from 1; the delete below removes the current row by
+                                ' its CD_ITEM.
                                 Dim Cd_Item_Referencia As Long = 1
                                 While .EOF <> True
 
@@ -419,7 +418,7 @@ Partial Public Class frm_Busca_Orcamentos_Pendentes
                                         CnBanco.Execute("DELETE FROM DBO.TBL_NOTAS_FATURAMENTO_ITENS " &
                                                         "WHERE CD_LANCAMENTO = " & Codigo_Lancamento &
                                                         " AND CD_MATERIAL = " & .Fields.Item("CD_MATERIAL").Value &
-                                                        " AND CD_ITEM = " & Cd_Item_Referencia)
+                                                        " AND CD_ITEM = " & .Fields.Item("CD_ITEM").Value)
                                     End If
 
                                     Material_Referencia = .Fields.Item("CD_MATERIAL").Value
@@ -477,8 +476,8 @@ Partial Public Class frm_Busca_Orcamentos_Pendentes
 
                                     frm_Principal.st_Status.Text = "Buscando Item Finalização Fluxograma do Orçamento."
                                     Application.DoEvents()
-                                    ' The quote moves to the item just below the highest CD_ITEM:
-                                    ' with items up to 6, it takes the status of item 5.
+                                    ' Busca_MaxItem gives the highest CD_ITEM plus one, so the quote
+                                    ' moves to the last item: with items up to 6, item 6.
                                     Dim Item_Finalizacao_Fluxograma As String = Busca_MaxItem("CD_ITEM", "TBL_EMPRESAS_FLUXOGRAMA_SITUACOES", "CD_EMPRESA = " & Codigo_Empresa) - 1
 
                                     frm_Principal.st_Status.Text = "Buscando Situação Finalização Fluxograma do Orçamento."
@@ -617,7 +616,7 @@ Partial Public Class frm_Busca_Orcamentos_Pendentes
             'Fim Parcelas
             '------------
 
-            If Numero_Volumes > 0 Then
+            If IsNumeric(Numero_Volumes) AndAlso Numero_Volumes > 0 Then
                 frm_Principal.st_Status.Text = "Aguarde... Atualizando Outros Valores/Volumes."
                 Application.DoEvents()
                 ' The quote's NR_QUANTIDADE, read before the transaction, becomes the header's
