@@ -3,13 +3,15 @@ Imports ADODB
 Partial Public Class frm_Busca_Ordem_Servico_Pendentes
     Inherits System.Windows.Forms.Form
 
+    Private _Filtro_Ultima_Pesquisa As String = Nothing
+
     ''' <summary>
     ''' Fills VL_LIMITE_CREDITO on every grid row whose client appears in the orders matched by
     ''' Filtro. Rows with no match keep their previous value. Filtro must be a WHERE fragment valid
     ''' for SEL_ORDEM_SERVICO.
     ''' </summary>
     Private Sub Exibir_Limite_Credito(ByVal Filtro As String)
-        Dim _Rst As ADODB.Recordset
+        Dim _Rst As ADODB.Recordset = Nothing
         Dim _Sql As String
         Dim _Limite As String
         Dim _Dtst As DataSet
@@ -80,6 +82,7 @@ Partial Public Class frm_Busca_Ordem_Servico_Pendentes
 
             Call Loading_Fim()
         Catch _Ex As Exception
+            Call Fechar_Recordset(_Rst)
             Call Trata_Erros((_Ex.Message & ControlChars.NewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name), Me.Name)
 
         End Try
@@ -153,7 +156,7 @@ Partial Public Class frm_Busca_Ordem_Servico_Pendentes
                                                                                     "",
                                                                                     "")
 
-                        _Filtro_Geral &= " AND CD_STATUS_SITUACAO <> " & CD_STATUS_SITUCAO_ANALISE
+                        _Filtro_Geral = "(" & _Filtro_Geral & ") AND CD_STATUS_SITUACAO <> " & CD_STATUS_SITUCAO_ANALISE
                         _Filtro_Geral = _Filtro_Geral & ")"
                     Else
                         ' With no situations linked to the user, any positive situation passes.
@@ -234,14 +237,17 @@ Partial Public Class frm_Busca_Ordem_Servico_Pendentes
                 _Filtro_Geral = _Filtro_Geral & " AND " & _Filtro_Situacoes_Permitidas
             End If
 
-            ' Returns without rebinding when the row count already matches the grid, for example
+            ' Returns without rebinding when the filter equals the last search and the row count
+            ' already matches the grid, for example
             ' when a periodic refresh finds 12 orders and the grid shows 12. The vendor
             ' restriction added below is not part of this count. The count is also taken on
             ' TBL_ORDEM_SERVICO, while the rows come from SEL_ORDEM_SERVICO.
-            If Busca_Count("TBL_ORDEM_SERVICO", _Filtro_Geral) = dgv_Pesquisa.RowCount Then
+            If _Filtro_Geral = _Filtro_Ultima_Pesquisa AndAlso Busca_Count("TBL_ORDEM_SERVICO", _Filtro_Geral) = dgv_Pesquisa.RowCount Then
                 frm_Principal.st_Status.Text = "Pronto."
                 Exit Sub
             End If
+
+            _Filtro_Ultima_Pesquisa = _Filtro_Geral
 
             If Codigo_Usuario_Vendedor > 0 Then
                 ' The text from Verifica_Vendedores_Entidade is appended with no connector, so it
@@ -495,9 +501,9 @@ Partial Public Class frm_Busca_Ordem_Servico_Pendentes
                                                               "",
                                                               "")
 
-                ' CDbl throws on a non-numeric lookup result. The Catch then returns whatever
-                ' Aliquota_ICMS holds at that point.
-                If CDbl(Aliquota_ICMS) <= 0 Then
+                ' A non-numeric lookup result is treated like zero, so the fallback lookups
+                ' below run.
+                If Not IsNumeric(Aliquota_ICMS) OrElse CDbl(Aliquota_ICMS) <= 0 Then
                     If Verifica_UF_Filial_Entidade(Codigo_Filial, dgv_Pesquisa.CurrentRow.Cells("CD_CLIENTE").Value) = True Then
                         Application.DoEvents()
 
