@@ -146,10 +146,10 @@ Partial Public Class frm_Busca_Ordem_Servico_Pendentes
 
 
             ' The refresh timer runs only when the filter is off and Nr_Segundos_Pesquisa is
-            ' positive. Interval is in milliseconds, so a value of 5 gives 500.
+            ' positive. Interval is in milliseconds, so a value of 5 gives 5000.
             If Not X_Habilitar_Filtro Then
                 If Nr_Segundos_Pesquisa > 0 Then
-                    tim_Pesquisa.Interval = Nr_Segundos_Pesquisa * 100
+                    tim_Pesquisa.Interval = Nr_Segundos_Pesquisa * 1000
                     tim_Pesquisa.Enabled = True
                 End If
             End If
