@@ -51,14 +51,16 @@ Partial Public Class frm_Busca_Pedidos_Pendentes
                 X_Sql_Status = String.Empty
                 If XRs_Produto.RecordCount > 0 Then
                     ' The first status is taken here and the cursor moves on before the loop, so
-                    ' each status appears exactly once in the OR chain. The parenthesis opened
-                    ' here is closed after the final-step exclusion.
-                    X_Sql = String.Format(" (CD_STATUS = {0} ", XRs_Produto.Fields("CD_STATUS").Value)
+                    ' each status appears exactly once in the OR chain. The inner parenthesis
+                    ' closes the OR chain after the loop, and the outer one opened here is
+                    ' closed after the final-step exclusion.
+                    X_Sql = String.Format(" ((CD_STATUS = {0} ", XRs_Produto.Fields("CD_STATUS").Value)
                     XRs_Produto.MoveNext()
                     Do While Not XRs_Produto.EOF
                         X_Sql &= String.Format(" OR CD_STATUS = {0}", XRs_Produto.Fields("CD_STATUS").Value)
                         XRs_Produto.MoveNext()
                     Loop
+                    X_Sql &= ")"
                     'Pega status final do fluxograma
                     frm_Principal.st_Status.Text = "Buscando Status Finalização Fluxograma do Pedido."
                     ' Lets the status text paint before the blocking lookups run.
