@@ -70,14 +70,15 @@ Partial Public Class frm_Busca_Requisicao_Pendentes
             If rst.RecordCount > 0 Then
 
                 ' The first status is written before the loop so no OR leads the list. For user
-                ' statuses 3 and 5 this gives "(CD_STATUS_SITUACAO = 3 OR CD_STATUS_SITUACAO = 5".
-                X_Where = "("
+                ' statuses 3 and 5 this gives "((CD_STATUS_SITUACAO = 3 OR CD_STATUS_SITUACAO = 5)".
+                X_Where = "(("
                 X_Where = X_Where & "CD_STATUS_SITUACAO = " & rst.Fields("CD_STATUS").Value
                 rst.MoveNext()
                 Do While Not rst.EOF
                     X_Where = X_Where & " OR CD_STATUS_SITUACAO = " & rst.Fields("CD_STATUS").Value
                     rst.MoveNext()
                 Loop
+                X_Where = X_Where & ")"
                 frm_Principal.st_Status.Text = "Buscando Situação Finalização Fluxograma do Orçamento."
                 ' Lets the status text repaint before the blocking query. It also processes
                 ' pending input, so clicks and timer ticks can run at this point.
@@ -137,13 +138,13 @@ Partial Public Class frm_Busca_Requisicao_Pendentes
             ' Only the count is compared, so when the count matches the rows already shown, the
             ' rebind, item load, sound and pending warning are all skipped. On the first run with
             ' zero matches and an empty grid, this exits without alerting.
+            If Codigo_Usuario_Vendedor > 0 Then
+                X_Where = X_Where + Replace(Verifica_Vendedores_Entidade, "CD_ENTIDADE", "CD_ENTIDADE")
+            End If
+
             If Busca_Count("TBL_REQUISICAO", X_Where) = dgv_Pesquisa.RowCount Then 'NÃO EXISTEM ORÇAMENTOS
                 frm_Principal.st_Status.Text = "Pronto."
                 Exit Sub
-            End If
-
-            If Codigo_Usuario_Vendedor > 0 Then
-                X_Where = X_Where + Replace(Verifica_Vendedores_Entidade, "CD_ENTIDADE", "CD_ENTIDADE")
             End If
 
             If Trim(X_Where) = "" Then
@@ -422,7 +423,7 @@ Partial Public Class frm_Busca_Requisicao_Pendentes
             ' A zero or missing interval leaves the timer off, so the list refreshes only manually
             ' or on Shown.
             If Nr_Segundos_Pesquisa > 0 Then
-                tim_Pesquisa.Interval = (Nr_Segundos_Pesquisa * 100)
+                tim_Pesquisa.Interval = (Nr_Segundos_Pesquisa * 1000)
                 tim_Pesquisa.Enabled = True
             End If
 
