@@ -375,9 +375,10 @@ Partial Public Class frm_Busca_Requisicao_Pendentes
                                                    "CD_REQUISICAO = " &
                                                                  dgv_Pesquisa.CurrentRow.Cells("CD_REQUISICAO").Value &
                                                                  " AND CD_ITEM = " &
-                                                                 iCont_Itens,
+                                                                 Rst_Itens.Fields("CD_ITEM").Value,
                                                    "",
                                                    "")
+                            If IsNumeric(x_Codigo_Vendedor) = False Then x_Codigo_Vendedor = "NULL"
 
                             '   Verifica se há FT..     
                             frm_Principal.st_Status.Text = "Aguarde... Buscando Valores da Ficha Técnica."
@@ -439,11 +440,12 @@ Partial Public Class frm_Busca_Requisicao_Pendentes
                             .CursorLocation = 3
 
                             If .State = 1 Then .Close()
-                            ' One row per material: quantities are summed and the unit price is a
+                            ' One row per invoice line, ordered by material, carrying its
+                            ' material's totals: quantities are summed and the unit price is a
                             ' plain average of the line prices, not weighted by quantity. For
                             ' example, lines of 2 at 5.00 and 3 at 7.00 give quantity 5 and price
                             ' 6.00, so the total becomes 30.00.
-                            x_SQL = "SELECT CD_MATERIAL, SUM(NR_QUANTIDADE) AS NR_QUANTIDADE, SUM(VL_UNITARIO) / COUNT(CD_MATERIAL) AS VL_UNITARIO FROM DBO.SEL_NOTAS_FATURAMENTO_ITENS WHERE (CD_LANCAMENTO = " & x_Nota_Fatura & ") GROUP BY CD_MATERIAL"
+                            x_SQL = "SELECT I.CD_ITEM, I.CD_MATERIAL, G.NR_QUANTIDADE, G.VL_UNITARIO FROM DBO.SEL_NOTAS_FATURAMENTO_ITENS I INNER JOIN (SELECT CD_MATERIAL, SUM(NR_QUANTIDADE) AS NR_QUANTIDADE, SUM(VL_UNITARIO) / COUNT(CD_MATERIAL) AS VL_UNITARIO FROM DBO.SEL_NOTAS_FATURAMENTO_ITENS WHERE (CD_LANCAMENTO = " & x_Nota_Fatura & ") GROUP BY CD_MATERIAL) G ON G.CD_MATERIAL = I.CD_MATERIAL WHERE (I.CD_LANCAMENTO = " & x_Nota_Fatura & ") ORDER BY I.CD_MATERIAL, I.CD_ITEM"
                             Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, Rst_Itens_SEL, x_SQL)
                             x_SQL = String.Empty
 
@@ -478,13 +480,12 @@ Partial Public Class frm_Busca_Requisicao_Pendentes
                                         Application.DoEvents()
 
                                         ' This removes the line whose CD_ITEM equals this row's
-                                        ' position in the grouped result, counted from 1 by
-                                        ' ii_Item. The remaining lines of the material keep the
+                                        ' CD_ITEM. The remaining lines of the material keep the
                                         ' merged values.
                                         CnBanco.Execute("DELETE FROM DBO.TBL_NOTAS_FATURAMENTO_ITENS " &
                                                         "WHERE CD_LANCAMENTO = " & x_Nota_Fatura &
                                                             " AND CD_MATERIAL = " & .Fields("CD_MATERIAL").Value &
-                                                            " AND CD_ITEM = " & ii_Item)
+                                                            " AND CD_ITEM = " & .Fields("CD_ITEM").Value)
                                     End If
 
                                     Cd_Material_SEL = CLng(.Fields("CD_MATERIAL").Value)
@@ -715,7 +716,7 @@ Partial Public Class frm_Busca_Requisicao_Pendentes
             End If
 
             '   Atualiza Volumes
-            If x_Vol > 0 Then
+            If IsNumeric(x_Vol) AndAlso CDbl(x_Vol) > 0 Then
 
                 ' The volume count is written only when the quote's NR_QUANTIDADE is greater than
                 ' zero.
