@@ -278,6 +278,7 @@ Partial Public Class frm_CME
     ''' one stored procedure pair per item.
     ''' </summary>
     Private Sub btn_Atualizar_Impostos_Compras_Entradas_Click(sender As Object, e As EventArgs) Handles btn_Atualizar_Impostos_Compras_Entradas.Click
+        Dim Rst As Recordset = Nothing
         Try
 
             ' A non-numeric code leaves silently. The code is appended unquoted to the SQL below,
@@ -290,7 +291,8 @@ Partial Public Class frm_CME
             frm_Principal.st_Status.Text = "Aguarde... Atualizando Notas de Compras Entradas."
             System.Windows.Forms.Application.DoEvents()
 
-            Dim Rst As New Recordset, Sql As String
+            Rst = New Recordset
+            Dim Sql As String
             With Rst
                 .ActiveConnection = CnBanco
                 .CursorLocation = 3
@@ -325,9 +327,10 @@ Partial Public Class frm_CME
             ' This message also appears when the view returned no items for the code.
             MsgBox("Atualiazação Realizada com Sucesso!", vbInformation + vbOKOnly, My.Application.Info.Title)
         Catch ex As Exception
-            ' Only the cursor is restored on failure. The status bar keeps the last progress text,
-            ' and the recordset is not closed.
+            ' The cursor is restored and an open recordset is closed on failure. The status bar
+            ' keeps the last progress text.
             Me.Cursor = Cursors.Default
+            Fechar_Recordset(Rst)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name)
         End Try
     End Sub
