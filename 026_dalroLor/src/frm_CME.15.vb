@@ -154,6 +154,7 @@ Partial Public Class frm_CME
                 Application.DoEvents()
                 Dim rsDados As New Recordset
                 Dim SQL As String
+                Try
                 With rsDados
                     .ActiveConnection = CnBanco
                     ' A client-side cursor is used so RecordCount holds the real row count. With a
@@ -178,10 +179,13 @@ Partial Public Class frm_CME
                         Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, txtEnquadramentoIPI, "", ErrorIconAlignment.MiddleLeft)
                     End If
                     .Close()
-                    ' The recordset is closed and released only on the normal path. An exception
-                    ' jumps straight to Trata_Erros.
+                    ' The recordset is closed and released here on the normal path. If an
+                    ' exception occurs, the Finally block closes it before Trata_Erros runs.
                     rsDados = Nothing
                 End With
+                Finally
+                    Fechar_Recordset(rsDados)
+                End Try
             Else
                 ' Clearing the box is accepted. The description and error icon are both reset so
                 ' no stale text remains.
@@ -355,6 +359,7 @@ Partial Public Class frm_CME
                 Else
                     Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_SitTributaria_ISS, "Nenhuma Situação Tributária com este Código.", ErrorIconAlignment.MiddleLeft)
                     e.Cancel = True
+                    Exit Sub
                 End If
 
             End If
