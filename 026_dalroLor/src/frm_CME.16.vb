@@ -69,6 +69,7 @@ Partial Public Class frm_CME
     End Sub
 
     Private Sub Recalcula_Estoque_Notas_Faturamento_Saidas(X_Atual As Boolean)
+        Dim Rst_Notas As New ADODB.Recordset
         Try
             ' Answering No leaves before any table is touched. The delete below is not undone if
             ' the rebuild fails later.
@@ -87,7 +88,6 @@ Partial Public Class frm_CME
 
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Notas de Faturamento."
             Application.DoEvents()
-            Dim Rst_Notas As New ADODB.Recordset
             Dim Sql As String
             Dim Str_Filtro As String
 
@@ -148,6 +148,7 @@ Partial Public Class frm_CME
             Rst_Notas.Close()
             Rst_Notas = Nothing
         Catch Ex As Exception
+            Fechar_Recordset(Rst_Notas)
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -213,8 +214,8 @@ Partial Public Class frm_CME
             Rst_Notas.Close()
             Rst_Notas = Nothing
 
-            ' Runs whether or not any outgoing notes were found. Its own Try reports its errors
-            ' and returns, so the success message below still follows.
+            ' Runs whether or not any outgoing notes were found. Its errors pass on to the Catch
+            ' below, which reports them, so the success message below is skipped.
             Recalcula_Estoque_Notas_Emitidas_Entradas(X_Atual)
 
             Loading_Fim(False)
@@ -276,7 +277,7 @@ Partial Public Class frm_CME
             Rst_Notas.Close()
             Rst_Notas = Nothing
         Catch Ex As Exception
-            Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+            Throw
         End Try
     End Sub
 
@@ -298,11 +299,15 @@ Partial Public Class frm_CME
     End Sub
 
     ''' <summary>
-    ''' Also handles txtCodigoBeneficioPresumido. Both events pass txt_Operacao to ComFocus, not
-    ''' sender.
+    ''' Also handles txtCodigoBeneficioPresumido. Each event passes the box that raised it to
+    ''' ComFocus.
     ''' </summary>
     Private Sub txt_Operacao_GotFocus(sender As Object, e As EventArgs) Handles txt_Operacao.GotFocus, txtCodigoBeneficioPresumido.GotFocus
-        ComFocus(Me, txt_Operacao, "Código do Operação Benefício.", 0)
+        If sender Is txtCodigoBeneficioPresumido Then
+            ComFocus(Me, txtCodigoBeneficioPresumido, "Código do Operação Benefício.", 0)
+        Else
+            ComFocus(Me, txt_Operacao, "Código do Operação Benefício.", 0)
+        End If
     End Sub
 
     Private Sub txt_Operacao_ST_LostFocus(sender As Object, e As EventArgs) Handles txt_Operacao_ST.LostFocus
@@ -310,10 +315,14 @@ Partial Public Class frm_CME
     End Sub
 
     ''' <summary>
-    ''' Same shared wiring as the GotFocus handler. SemFocus always receives txt_Operacao.
+    ''' Same shared wiring as the GotFocus handler. SemFocus receives the box that raised it.
     ''' </summary>
     Private Sub txt_Operacao_LostFocus(sender As Object, e As EventArgs) Handles txt_Operacao.LostFocus, txtCodigoBeneficioPresumido.LostFocus
-        SemFocus(Me, txt_Operacao, 1)
+        If sender Is txtCodigoBeneficioPresumido Then
+            SemFocus(Me, txtCodigoBeneficioPresumido, 1)
+        Else
+            SemFocus(Me, txt_Operacao, 1)
+        End If
     End Sub
 
     Private Sub txt_Operacao_ST_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Operacao_ST.KeyDown
