@@ -247,6 +247,7 @@ Partial Public Class frm_CME
 
                     If .RecordCount = 0 Then
                         Call Provider_Erro(frm_Principal.ErrorProvider, txtClassificacaoTributariaIBSCBS, "Nenhum Registro com este Código", ErrorIconAlignment.MiddleLeft)
+                        lblClassificacaoTributariaIBSCBS.Text = ""
                     ElseIf .RecordCount = 1 Then
                         txtClassificacaoTributariaIBSCBS.Text = .Fields("CD_ID").Value
                         lblClassificacaoTributariaIBSCBS.Text = .Fields("CD_CST_IBS_CBS").Value & " - " & .Fields("DS_CST_IBS_CBS").Value & " - " &
@@ -259,6 +260,7 @@ Partial Public Class frm_CME
                             frm_Nome = Me.Name & "_ClassificacaoTributariaCstIbsCbs"
                             Dim frmPesquisa = New frm_PesqClassificacaoTributariaCstIbsCbs()
                             frmPesquisa.ShowDialog()
+                            frmPesquisa.Dispose()
                         End If
                     End If
 
@@ -272,6 +274,7 @@ Partial Public Class frm_CME
                     frm_Nome = Me.Name & "_ClassificacaoTributariaCstIbsCbs"
                     Dim frmPesquisa = New frm_PesqClassificacaoTributariaCstIbsCbs()
                     frmPesquisa.ShowDialog()
+                    frmPesquisa.Dispose()
                 Else
                     lblClassificacaoTributariaIBSCBS.Text = ""
                 End If
@@ -393,6 +396,7 @@ Partial Public Class frm_CME
                     If .RecordCount = 0 Then
                         Call Provider_Erro(frm_Principal.ErrorProvider, txtCodigoBeneficioPresumido, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
                         lblBeneficioPresumido.Text = ""
+                        .Close()
                         Exit Sub
                     Else
                         lblBeneficioPresumido.Text = .Fields("DS_OPERACAO_FISCAL").Value
