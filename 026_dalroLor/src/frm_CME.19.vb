@@ -85,6 +85,7 @@ Partial Public Class frm_CME
 
                     ' Modal. This method does not query again after the dialog closes.
                     frm_PesqCodigoIndicadorOperacao.ShowDialog()
+                    frm_PesqCodigoIndicadorOperacao.Dispose()
                 Else
                     lblCodigoIndicadorOperacao.Text = ""
                 End If
@@ -107,7 +108,11 @@ Partial Public Class frm_CME
 
         If String.IsNullOrWhiteSpace(txtCreditoPresumido.Text) Then Return
 
-        Dim codigo = CDbl(txtCreditoPresumido.Text)
+        Dim codigo As Double
+        If Not Double.TryParse(txtCreditoPresumido.Text, codigo) Then
+            Provider_Erro(frm_Principal.ErrorProvider, txtCreditoPresumido, "Código não encontrado")
+            Return
+        End If
 
         ' FirstOrDefault returns Nothing when no row matches, which the check below reports. If
         ' several rows match, the first one is used.
@@ -140,7 +145,11 @@ Partial Public Class frm_CME
 
         If String.IsNullOrWhiteSpace(txt_ContaContabilEDF.Text) Then Return
 
-        Dim codigo = CDbl(txt_ContaContabilEDF.Text)
+        Dim codigo As Double
+        If Not Double.TryParse(txt_ContaContabilEDF.Text, codigo) Then
+            Provider_Erro(frm_Principal.ErrorProvider, txt_ContaContabilEDF, "Código não encontrado")
+            Return
+        End If
 
         Dim contaContabil = _contexto.
             BuscarTodosRegistros(Of PlanoConta)(Function(x) x.CodigoConta = codigo).
