@@ -312,6 +312,8 @@ Partial Public Class frm_CME
             Else
                Get_Movimentacao_Estoque = False
             End If
+
+            .Close()
          End With
       Catch EX As Exception
          Call Trata_Erros(EX.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
