@@ -145,8 +145,15 @@ Partial Public Class frm_CME
 
                 ' Log rows are removed before the nature, so no log row is left pointing at a
                 ' deleted code.
-                CnBanco.Execute("DELETE FROM DBO.TBL_CME_LOG WHERE CD_CME = " & CLng(txt_Codigo.Text))
-                CnBanco.Execute("DELETE FROM DBO.TBL_CME WHERE CD_CME = " & CLng(txt_Codigo.Text))
+                CnBanco.BeginTrans()
+                Try
+                    CnBanco.Execute("DELETE FROM DBO.TBL_CME_LOG WHERE CD_CME = " & CLng(txt_Codigo.Text))
+                    CnBanco.Execute("DELETE FROM DBO.TBL_CME WHERE CD_CME = " & CLng(txt_Codigo.Text))
+                    CnBanco.CommitTrans()
+                Catch
+                    CnBanco.RollbackTrans()
+                    Throw
+                End Try
 
             Else
 
