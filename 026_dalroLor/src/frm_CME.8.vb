@@ -374,7 +374,7 @@ Partial Public Class frm_CME
                                 cmb_TipoAnexo.SelectedIndex = 0
                         End Select
 
-                        If Not IsDBNull(TbCME.Fields("CD_TIPO_ANEXO").Value) Then
+                        If Not IsDBNull(TbCME.Fields("ID_CME_ANEXO").Value) Then
                             txt_Anexo.Text = TbCME.Fields("ID_CME_ANEXO").Value
                         End If
 
