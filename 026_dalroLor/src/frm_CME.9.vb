@@ -384,7 +384,6 @@ Partial Public Class frm_CME
             cmb_Tributacao_ISSQN.Items.Add("62 - Imposto devido no Município, sem obrigação de retenção na fonte")
             cmb_Tributacao_ISSQN.Items.Add("63 - Imposto devido fora do Município, com obrigação de retenção na fonte")
             cmb_Tributacao_ISSQN.Items.Add("64 - Imposto devido fora do Município, sem obrigação de retenção na fonte")
-            cmb_Tributacao_ISSQN.Items.Add("64 - Imposto devido fora do Município, sem obrigação de retenção na fonte")
             cmb_Tributacao_ISSQN.Items.Add("68 - Não tributável")
             cmb_Tributacao_ISSQN.Items.Add("69 - Imposto recolhido pelo regime único de arrecadação Simples Nacional")
             cmb_Tributacao_ISSQN.Items.Add("78 - Não tributável")
