@@ -105,9 +105,10 @@ Partial Public Class frm_CME_Contabilizacao
         ' If the query fails, the error is reported and the function still returns False.
         Verifica_Duplicidade = False
 
+        Dim Tb_Contabilizacao As New ADODB.Recordset
+
         Try
 
-            Dim Tb_Contabilizacao As New ADODB.Recordset
             Dim SQL As String
 
             With Tb_Contabilizacao
@@ -134,6 +135,10 @@ Partial Public Class frm_CME_Contabilizacao
         Catch ex As Exception
 
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
+
+        Finally
+
+            Fechar_Recordset(Tb_Contabilizacao)
 
         End Try
 
