@@ -466,24 +466,26 @@ Partial Public Class frm_CME_Contabilizacao
 
                     Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, Rst, SQL)
 
-                    SQL = ""
+                    Try
+                        SQL = ""
 
-                    ' An unknown branch code is the only case that cancels validation and holds
-                    ' focus. A blank or non-numeric code shows the error but still lets focus move
-                    ' on.
-                    If .RecordCount = 0 Then
-                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Filial, "Nenhuma Filial com este Código", ErrorIconAlignment.MiddleLeft)
-                        e.Cancel = True
-                    Else
-                        ' A null DS_FILIAL makes CStr throw. The catch below reports it, the label
-                        ' keeps its old text, and validation is not cancelled.
-                        lbl_Filial.Text = CStr(.Fields("DS_FILIAL").Value)
-                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Filial, "", ErrorIconAlignment.MiddleLeft)
-                    End If
-
-                    ' The recordset is closed here only on the normal path. An exception from the
-                    ' lookup goes straight to the catch without closing it.
-                    .Close()
+                        ' An unknown branch code is the only case that cancels validation and holds
+                        ' focus. A blank or non-numeric code shows the error but still lets focus move
+                        ' on.
+                        If .RecordCount = 0 Then
+                            Call Provider_Erro(frm_Principal.ErrorProvider, txt_Filial, "Nenhuma Filial com este Código", ErrorIconAlignment.MiddleLeft)
+                            e.Cancel = True
+                        Else
+                            ' A null DS_FILIAL makes CStr throw. The catch below reports it, the label
+                            ' keeps its old text, and validation is not cancelled.
+                            lbl_Filial.Text = CStr(.Fields("DS_FILIAL").Value)
+                            Call Provider_Erro(frm_Principal.ErrorProvider, txt_Filial, "", ErrorIconAlignment.MiddleLeft)
+                        End If
+                    Finally
+                        ' The recordset is closed on both the normal path and when the lookup
+                        ' throws.
+                        Fechar_Recordset(Rst)
+                    End Try
                 End With
 
                 Rst = Nothing
