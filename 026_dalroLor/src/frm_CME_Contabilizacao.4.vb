@@ -19,7 +19,7 @@ Partial Public Class frm_CME_Contabilizacao
                 If IsNumeric(txt_Compras_COFINS.Text) Then
                     ' Nothing in this handler resets the status bar text after the search, on any
                     ' path.
-                    frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela Contábil Vendas Cofins."
+                    frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela Contábil Compras COFINS."
                     ' DoEvents lets the status text repaint before the query blocks the UI thread.
                     Application.DoEvents()
 
