@@ -86,9 +86,10 @@ Partial Public Class frm_CME_Contabilizacao
 
         Catch ex As Exception
 
-            ' Any failure, such as a connection or query error, ends up here. If it happens before
-            ' the not-found branch, e.Cancel stays False and focus is allowed to leave the box.
+            ' Any failure, such as a connection or query error, ends up here. Validation is
+            ' cancelled so focus stays in the box until the code can be checked.
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            e.Cancel = True
 
         End Try
 
