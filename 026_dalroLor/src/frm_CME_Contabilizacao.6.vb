@@ -19,6 +19,7 @@ Partial Public Class frm_CME_Contabilizacao
     ''' numeric.
     ''' </summary>
     Private Sub txt_Vendas_COFINS_Validating(sender As Object, e As CancelEventArgs) Handles txt_Vendas_COFINS.Validating
+        Dim Rec As Recordset = Nothing
         Try
             ' When the text equals txt_DescCampo there is nothing to look up, and the label and
             ' error icon are left as they are.
@@ -30,7 +31,7 @@ Partial Public Class frm_CME_Contabilizacao
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela Contábil Vendas Cofins."
                 ' Lets the status bar repaint before the query blocks the UI thread.
                 Application.DoEvents()
-                Dim Rec As New Recordset
+                Rec = New Recordset
                 With Rec
                     .ActiveConnection = CnBanco
                     ' A client-side cursor gives an exact RecordCount. The zero check below
@@ -68,6 +69,7 @@ Partial Public Class frm_CME_Contabilizacao
             ' e.Cancel keeps whatever value it had when the exception was raised, so a failure
             ' before the lookup result lets focus move on.
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            Fechar_Recordset(Rec)
         End Try
     End Sub
 
@@ -92,6 +94,7 @@ Partial Public Class frm_CME_Contabilizacao
         SemFocus(Me, txt_Vendas_ICMS, 1)
     End Sub
     Private Sub txt_Vendas_ICMS_Validating(sender As Object, e As CancelEventArgs) Handles txt_Vendas_ICMS.Validating
+        Dim Rec As Recordset = Nothing
         Try
             ' From here on this handler matches the COFINS one step for step, including the client
             ' cursor and the zero-count check.
@@ -99,7 +102,7 @@ Partial Public Class frm_CME_Contabilizacao
             If IsNumeric(txt_Vendas_ICMS.Text) Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela Contábil Vendas ICMS."
                 Application.DoEvents()
-                Dim Rec As New Recordset
+                Rec = New Recordset
                 With Rec
                     .ActiveConnection = CnBanco
                     .CursorLocation = CursorLocationEnum.adUseClient
@@ -125,6 +128,7 @@ Partial Public Class frm_CME_Contabilizacao
             End If
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            Fechar_Recordset(Rec)
         End Try
     End Sub
 
@@ -148,13 +152,14 @@ Partial Public Class frm_CME_Contabilizacao
         SemFocus(Me, txt_Vendas_IPI, 1)
     End Sub
     Private Sub txt_Vendas_IPI_Validating(sender As Object, e As CancelEventArgs) Handles txt_Vendas_IPI.Validating
+        Dim Rec As Recordset = Nothing
         Try
             ' Same early exit as the other fields when the text equals txt_DescCampo.
             If txt_Vendas_IPI.Text = txt_DescCampo Then Exit Sub
             If IsNumeric(txt_Vendas_IPI.Text) Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela Contábil Vendas IPI."
                 Application.DoEvents()
-                Dim Rec As New Recordset
+                Rec = New Recordset
                 With Rec
                     .ActiveConnection = CnBanco
                     .CursorLocation = CursorLocationEnum.adUseClient
@@ -179,6 +184,7 @@ Partial Public Class frm_CME_Contabilizacao
             End If
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            Fechar_Recordset(Rec)
         End Try
     End Sub
 
@@ -200,12 +206,13 @@ Partial Public Class frm_CME_Contabilizacao
         SemFocus(Me, txt_Vendas_ISS, 1)
     End Sub
     Private Sub txt_Vendas_ISS_Validating(sender As Object, e As CancelEventArgs) Handles txt_Vendas_ISS.Validating
+        Dim Rec As Recordset = Nothing
         Try
             If txt_Vendas_ISS.Text = txt_DescCampo Then Exit Sub
             If IsNumeric(txt_Vendas_ISS.Text) Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela Contábil Vendas ISS."
                 Application.DoEvents()
-                Dim Rec As New Recordset
+                Rec = New Recordset
                 With Rec
                     .ActiveConnection = CnBanco
                     .CursorLocation = CursorLocationEnum.adUseClient
@@ -230,6 +237,7 @@ Partial Public Class frm_CME_Contabilizacao
             End If
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            Fechar_Recordset(Rec)
         End Try
     End Sub
 
@@ -251,12 +259,13 @@ Partial Public Class frm_CME_Contabilizacao
         SemFocus(Me, txt_Vendas_PIS, 1)
     End Sub
     Private Sub txt_Vendas_PIS_Validating(sender As Object, e As CancelEventArgs) Handles txt_Vendas_PIS.Validating
+        Dim Rec As Recordset = Nothing
         Try
             If txt_Vendas_PIS.Text = txt_DescCampo Then Exit Sub
             If IsNumeric(txt_Vendas_PIS.Text) Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela Contábil Vendas PIS."
                 Application.DoEvents()
-                Dim Rec As New Recordset
+                Rec = New Recordset
                 With Rec
                     .ActiveConnection = CnBanco
                     .CursorLocation = CursorLocationEnum.adUseClient
@@ -281,6 +290,7 @@ Partial Public Class frm_CME_Contabilizacao
             End If
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            Fechar_Recordset(Rec)
         End Try
     End Sub
 
@@ -303,12 +313,13 @@ Partial Public Class frm_CME_Contabilizacao
         SemFocus(Me, txt_Vendas_Principal, 1)
     End Sub
     Private Sub txt_Vendas_Principal_Validating(sender As Object, e As CancelEventArgs) Handles txt_Vendas_Principal.Validating
+        Dim Rec As Recordset = Nothing
         Try
             If txt_Vendas_Principal.Text = txt_DescCampo Then Exit Sub
             If IsNumeric(txt_Vendas_Principal.Text) Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela Contábil Vendas."
                 Application.DoEvents()
-                Dim Rec As New Recordset
+                Rec = New Recordset
                 With Rec
                     .ActiveConnection = CnBanco
                     .CursorLocation = CursorLocationEnum.adUseClient
@@ -333,6 +344,7 @@ Partial Public Class frm_CME_Contabilizacao
             End If
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            Fechar_Recordset(Rec)
         End Try
     End Sub
 
@@ -354,12 +366,13 @@ Partial Public Class frm_CME_Contabilizacao
         SemFocus(Me, txt_Vendas_ST, 1)
     End Sub
     Private Sub txt_Vendas_ST_Validating(sender As Object, e As CancelEventArgs) Handles txt_Vendas_ST.Validating
+        Dim Rec As Recordset = Nothing
         Try
             If txt_Vendas_ST.Text = txt_DescCampo Then Exit Sub
             If IsNumeric(txt_Vendas_ST.Text) Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela Contábil Vendas ST."
                 Application.DoEvents()
-                Dim Rec As New Recordset
+                Rec = New Recordset
                 With Rec
                     .ActiveConnection = CnBanco
                     .CursorLocation = CursorLocationEnum.adUseClient
@@ -384,6 +397,7 @@ Partial Public Class frm_CME_Contabilizacao
             End If
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            Fechar_Recordset(Rec)
         End Try
     End Sub
 
