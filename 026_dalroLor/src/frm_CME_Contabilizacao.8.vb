@@ -153,12 +153,12 @@ Partial Public Class frm_CME_Contabilizacao
             ' entry and is only discarded.
             If IsNumeric(lbl_Cod.Text) Then
                 ' DefaultButton2 makes No the default, so pressing Enter does not delete.
-                If MsgBox("Confirma Exclusão da Filial : " & txt_Filial.Text & "?" & "", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = MsgBoxResult.No Then Exit Sub
+                If MsgBox("Confirma Exclusão da Filial : " & txt_Filial.Text & "?" & "", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = MsgBoxResult.No Then frm_Principal.st_Status.Text = "Pronto." : Exit Sub
 
                 Loading_Inicia(False)
                 Deleta_Dados("TBL_CME_CONTABILIZACAO", "(CD_CONTABILIZACAO = " & lbl_Cod.Text & ")")
             Else
-                If MsgBox("Cancelar Cadastro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = MsgBoxResult.No Then Exit Sub
+                If MsgBox("Cancelar Cadastro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = MsgBoxResult.No Then frm_Principal.st_Status.Text = "Pronto." : Exit Sub
             End If
 
             Novo(2)
