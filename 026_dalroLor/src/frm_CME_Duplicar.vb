@@ -107,6 +107,8 @@ Public Class frm_CME_Duplicar
 
     Private Sub btn_Executar_Click(sender As Object, e As System.EventArgs) Handles btn_Executar.Click
 
+        Dim TbFiliais As New Recordset
+
         Try
 
             If IsNumeric(txt_Empresa.Text) = False Then
@@ -138,7 +140,6 @@ Public Class frm_CME_Duplicar
             Dim Query As String = ""
             Dim Contador As Long = 0
 
-            Dim TbFiliais As New Recordset
             With TbFiliais
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = CursorLocationEnum.adUseServer
@@ -459,6 +460,8 @@ Public Class frm_CME_Duplicar
 
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, Name, Nothing)
+        Finally
+            Fechar_Recordset(TbFiliais)
         End Try
 
     End Sub
