@@ -263,7 +263,7 @@ Partial Public Class frm_Calcular_Metros_Cubicos
                         If Trim(dalroLor.frm_Notas_Faturamento_Simplificado.txt_OBS.Text) <> "" Then
                             dalroLor.frm_Notas_Faturamento_Simplificado.txt_OBS.Text &= $" Largura = {txt_NrLargura.Text} (L), Altura = {txt_NrAltura.Text}(A) = {metroQuadradoCalculado} {observacaoQuantidade}"
                         Else
-                            dalroLor.frm_Notas_Faturamento_Simplificado.txt_OBS.Text = $"Largura = {txt_NrLargura.Text} (L, Altura = {txt_NrAltura.Text}(A) = {If(metroQuadradoCalculado < Nr_Metro_Quadrado_Minimo, Nr_Metro_Quadrado_Minimo & Environment.NewLine & MensagemObservacaoInferiorMinimo(), metroQuadradoCalculado)} {observacaoQuantidade}"
+                            dalroLor.frm_Notas_Faturamento_Simplificado.txt_OBS.Text = $"Largura = {txt_NrLargura.Text} (L), Altura = {txt_NrAltura.Text}(A) = {If(metroQuadradoCalculado < Nr_Metro_Quadrado_Minimo, Nr_Metro_Quadrado_Minimo & Environment.NewLine & MensagemObservacaoInferiorMinimo(), metroQuadradoCalculado)} {observacaoQuantidade}"
                         End If
 
                     Case "frm_Pedidos_Itens"
@@ -544,7 +544,7 @@ Partial Public Class frm_Calcular_Metros_Cubicos
                 ' The zero result applies only when quantity and cut are both zero and the grouped
                 ' condition on the other fields holds. Every other case goes through the product
                 ' below.
-                If txt_NrQuantidade.Text = 0 AndAlso Not (txt_NrComprimento.Text = 0 AndAlso txt_NrLargura.Text = 0 AndAlso txt_NrEspessura.Text = 0 AndAlso txt_NrDensidade.Text = True) AndAlso txt_NrCorte.Text = 0 Then
+                If txt_NrQuantidade.Text = 0 AndAlso (txt_NrComprimento.Text = 0 AndAlso txt_NrLargura.Text = 0 AndAlso txt_NrEspessura.Text = 0 AndAlso txt_NrDensidade.Text = 0) AndAlso txt_NrCorte.Text = 0 Then
                     QtdePeso = 0
                 Else
                     ' Any factor left at 0 counts as 1, so unused measurements drop out instead of
@@ -565,7 +565,7 @@ Partial Public Class frm_Calcular_Metros_Cubicos
                     Case "frm_Orcamentos_Balcao"
                         ' No note is written for this caller.
                         My.Forms.frm_Orcamentos_Balcao.txt_NrQuantidade.Text = QtdePeso
-                        My.Forms.frm_Orcamentos_Balcao.ed_VlTotal.Text = QtdePeso * txt_NrComprimento.Text * My.Forms.frm_Orcamentos_Balcao.txt_VlUnitario.Text
+                        My.Forms.frm_Orcamentos_Balcao.ed_VlTotal.Text = QtdePeso * My.Forms.frm_Orcamentos_Balcao.txt_VlUnitario.Text
 
                     Case "frm_Pedidos_Itens"
                         My.Forms.frm_Pedidos_Itens.txt_NrQuantidade.Text = QtdePeso
