@@ -256,12 +256,13 @@ Partial Public Class frm_Calcular_Metros_Cubicos
     End Function
 
     Private Sub Verifica_Produto()
+        Dim rs As Recordset = Nothing
         Try
             ' DoEvents lets the status text paint before the queries block the UI thread.
             frm_Principal.st_Status.Text = "Aguarde... Verificando Configurações do Produto."
             Application.DoEvents()
 
-            Dim rs As New Recordset
+            rs = New Recordset
             rs.ActiveConnection = ConexaoBd.CnBanco
             rs.CursorLocation = CursorLocationEnum.adUseClient
             Dim sql As String = ObterSqlProduto()
@@ -342,6 +343,7 @@ Partial Public Class frm_Calcular_Metros_Cubicos
             If txt_NrQuantidade.Enabled = True Then txt_NrQuantidade.SelectAll()
 
         Catch ex As Exception
+            Fechar_Recordset(rs)
             Trata_Erros(ex.Message + ControlChars.NewLine + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -425,10 +427,10 @@ Partial Public Class frm_Calcular_Metros_Cubicos
     Private Function ObterCalculoPorArea() As Decimal
         Formata_Campos()
         ' Quantity is the entered area divided by one piece's height times width. For example,
-        ' height 2, width 1.5 and area 9 give 9 / 3 = 3. Decimal Math.Round rounds halves to even
-        ' by default, so 2.5 gives 2, while typed quantities are rounded up.
-        Dim resultadoArea As Decimal = (1 / (Decimal.Parse(txt_NrAltura.Text) * Decimal.Parse(txt_NrLargura.Text))) * Decimal.Parse(txt_NrAreaAtendida.Text)
-        Return If(xUnidadeInteira, Math.Round(resultadoArea), resultadoArea)
+        ' height 2, width 1.5 and area 9 give 9 / 3 = 3. For whole-number units the result is
+        ' rounded up, so 2.5 gives 3, as typed quantities are.
+        Dim resultadoArea As Decimal = Decimal.Parse(txt_NrAreaAtendida.Text) / (Decimal.Parse(txt_NrAltura.Text) * Decimal.Parse(txt_NrLargura.Text))
+        Return If(xUnidadeInteira, Math.Ceiling(resultadoArea), resultadoArea)
     End Function
 
     Private Sub txtAlturaAreaAtendida_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtAlturaAreaAtendida.KeyDown
