@@ -125,6 +125,8 @@ Partial Public Class frm_Carteira
 
             cboCodigoMovimento.SelectedIndex = codigoMovimentoIndice
 
+            Loading_Fim(False)
+
             frm_Principal.st_Status.Text = "Pronto."
 
             rc = Nothing
