@@ -118,6 +118,7 @@ Partial Public Class frm_Carteira
                 Call FuncoesPraticagem.BuscaNomePesquisaSecundaria(txt_ContaCorrenteFluxo.Text, "SEL_FINANCEIRO_CONTA_CORRENTE", lbl_DescricaoContaCorrenteFluxo, txt_ContaCorrenteFluxo, "DS_CONTA_CORRENTE", "CD_CONTA_CORRENTE", "", True, False)
             End If
         End If
+        frmPesquisaContaCorrente.Dispose()
     End Function
 
     Private Sub txtContaCorrenteFluxo_Validating(sender As Object, e As CancelEventArgs) Handles txt_ContaCorrenteFluxo.Validating
@@ -198,7 +199,9 @@ Partial Public Class frm_Carteira
         Dim frmPesquisaCarteira = New frmPesquisaPadraoPraticagem(parametrosPesquisa, 0)
         frmPesquisaCarteira.ShowDialog()
 
-        Return frmPesquisaCarteira.codigoSelecionados
+        Dim codigosSelecionados As String = frmPesquisaCarteira.codigoSelecionados
+        frmPesquisaCarteira.Dispose()
+        Return codigosSelecionados
     End Function
     Private Sub cmbCarteiraDeposito_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbCarteiraDeposito.SelectedIndexChanged
         SelecionarCarteiraUtilizacao()
@@ -223,6 +226,7 @@ Partial Public Class frm_Carteira
         If dlg.ShowDialog = DialogResult.OK Then
             txtCaminhoArquivoCarteiraDeposito.Text = dlg.FileName
         End If
+        dlg.Dispose()
 
     End Sub
 End Class
