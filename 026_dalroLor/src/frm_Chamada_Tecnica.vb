@@ -67,6 +67,7 @@ Public Class frm_Chamada_Tecnica
         Dim Nm_Relatorio As String
         Dim Ds_Relatorio As String
         Dim Tt_Relatorio As String
+        Dim X_Exibido As Boolean = False
         Try
             If dgv_Pesquisa.RowCount <= 0 Then Exit Sub
             dalroLor.frm_Principal.st_Status.Text = "Aguarde... Configurando Relatório."
@@ -75,7 +76,7 @@ Public Class frm_Chamada_Tecnica
             '===============================================================================
             'CONFIGURO A FORMULA DE SELEÇÃO DO RELATÓRIO.
             '===============================================================================
-            Ds_Formula_Relatorio = "{SEL_CHAMADOS.CD_CHAMADO} = " & 0
+            Ds_Formula_Relatorio = "{SEL_CHAMADOS.CD_CHAMADO} = " & dgv_Pesquisa.CurrentRow.Cells.Item("CD_CHAMADO").Value
             dalroLor.frm_Principal.st_Status.Text = "Aguarde... Executando Relatório."
             Application.DoEvents()
             If Not IsNumeric(Nr_Zoom) Then
@@ -179,6 +180,12 @@ Public Class frm_Chamada_Tecnica
             frm_Relatorio.MdiParent = frm_Principal
             frm_Relatorio.WindowState = System.Windows.Forms.FormWindowState.Maximized
             frm_Relatorio.Show()
+            X_Exibido = True
+            Dim Rp_Exibido As ReportDocument = Rp_Relatorio
+            AddHandler frm_Relatorio.Disposed, Sub(s, a)
+                                                   Rp_Exibido.Close()
+                                                   Rp_Exibido.Dispose()
+                                               End Sub
             If File.Exists(My.Application.Info.DirectoryPath & "\RelatoriosPDF\Relatorio_" & Sessao_ID & ".pdf") Then
                 File.Delete(My.Application.Info.DirectoryPath & "\RelatoriosPDF\Relatorio_" & Sessao_ID & ".pdf")
             End If
@@ -188,8 +195,10 @@ Public Class frm_Chamada_Tecnica
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name,
                              Me.Name, Nothing)
         Finally
-            Rp_Relatorio.Close()
-            Rp_Relatorio.Dispose()
+            If Not X_Exibido Then
+                Rp_Relatorio.Close()
+                Rp_Relatorio.Dispose()
+            End If
             Rp_Relatorio = Nothing
         End Try
     End Sub
@@ -214,6 +223,7 @@ Public Class frm_Chamada_Tecnica
             TbChamado = Nothing
             If TbPermissoes.State = 1 Then TbPermissoes.Close()
             TbPermissoes = Nothing
+            If CnBanco_Remoto.State = 1 Then CnBanco_Remoto.Close()
             Libera_Form(Me)
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name,
@@ -309,7 +319,7 @@ Public Class frm_Chamada_Tecnica
     Private Sub Carregado_Dados_Iniciais()
         Dim Obj_Cryptografia As Cryptografia
         Try
-            If Not Conexao_Remota() Then Me.Close()
+            If Not Conexao_Remota() Then Me.Close() : Exit Sub
 
             dalroLor.frm_Principal.st_Status.Text = "Aguarde... Buscando Dados da Empresa."
             Application.DoEvents()
@@ -506,9 +516,9 @@ Public Class frm_Chamada_Tecnica
     Private Sub txt_Texto_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txt_Texto.KeyPress
         Try
             Select Case cmb_Campos.SelectedIndex
-                Case 0, 1 'Codigo, Nome
+                Case 0 'Codigo
                     e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
-                Case Else 'Data
+                Case Else 'Nome, Data
                     e.KeyChar = Letras(e.KeyChar, False)
             End Select
         Catch ex As Exception
@@ -531,10 +541,10 @@ Public Class frm_Chamada_Tecnica
     Private Sub cmb_Campos_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmb_Campos.SelectedIndexChanged
         Try
             Select Case cmb_Campos.SelectedIndex
-                Case 0, 1 'Codigo, Nome
-                    cmb_Metodo.Enabled = False
-                Case Else 'DATA
+                Case 1 'Nome
                     cmb_Metodo.Enabled = True
+                Case Else 'Codigo, DATA
+                    cmb_Metodo.Enabled = False
             End Select
             txt_Texto.Text = ""
             txt_Texto.Focus()
