@@ -85,7 +85,12 @@ Public Class frm_Chamada_Tecnica_Cadastro
                 frm_Principal.st_Status.Text = "Aguarde... Configurando Email's de Envio."
                 Application.DoEvents()
 
-                Para = New MailAddress(Ds_Email_Destino, "")
+                Try
+                    Para = New MailAddress(Ds_Email_Destino, "")
+                Catch ex As FormatException
+                    Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, Me.Name)
+                    Continue For
+                End Try
 
                 Dim Mail As New MailMessage(De, Para)
                 Mail.IsBodyHtml = True
@@ -139,6 +144,7 @@ Public Class frm_Chamada_Tecnica_Cadastro
 
         Loading_Fim()
 
+        SMTP_Mail.Dispose()
         SMTP_Mail = Nothing
 
         Me.Cursor = Cursors.Default
@@ -205,6 +211,7 @@ Public Class frm_Chamada_Tecnica_Cadastro
 
     Private Sub Relatorio()
         Dim Rel_Configurar As New ReportDocument
+        Dim Rel_Exibido As Boolean = False
 
         Try
             If IsNumeric(lbl_Cod.Text) = False Then
@@ -321,6 +328,11 @@ Public Class frm_Chamada_Tecnica_Cadastro
 
             Rel_Form.MdiParent = frm_Principal
             Rel_Form.WindowState = FormWindowState.Maximized
+            AddHandler Rel_Form.Disposed, Sub()
+                                              Rel_Configurar.Close()
+                                              Rel_Configurar.Dispose()
+                                          End Sub
+            Rel_Exibido = True
             Rel_Form.Show()
 
             If File.Exists(My.Application.Info.DirectoryPath & "\RelatoriosPDF\Relatorio_" & Variaveis.Sessao_ID & ".pdf") Then
@@ -336,9 +348,11 @@ Public Class frm_Chamada_Tecnica_Cadastro
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, Me.Name)
 
         Finally
-            Rel_Configurar.Close()
-            Rel_Configurar.Dispose()
-            Rel_Configurar = Nothing
+            If Not Rel_Exibido Then
+                Rel_Configurar.Close()
+                Rel_Configurar.Dispose()
+                Rel_Configurar = Nothing
+            End If
         End Try
 
     End Sub
@@ -442,7 +456,7 @@ Public Class frm_Chamada_Tecnica_Cadastro
 
                 Dim Cd_Revenda As String = Get_Codigo_Revenda()
 
-                .Fields("CD_REVENDA").Value = CDbl(Cd_Revenda)
+                If IsNumeric(Cd_Revenda) Then .Fields("CD_REVENDA").Value = CDbl(Cd_Revenda)
 
                 .Update()
 
@@ -568,6 +582,7 @@ Public Class frm_Chamada_Tecnica_Cadastro
             Next
 
         Catch ex As Exception
+            Throw
         End Try
     End Sub
 
@@ -669,7 +684,10 @@ Public Class frm_Chamada_Tecnica_Cadastro
         Try
 
             'Conexao Remota Para Gravar Chamados do Cliente
-            If Not Conexao_Remota() Then Me.Close()
+            If Not Conexao_Remota() Then
+                Me.Close()
+                Exit Sub
+            End If
 
             st_Pesquisa.Text = "Aguarde... Buscando Dados da Empresa."
             Application.DoEvents()
