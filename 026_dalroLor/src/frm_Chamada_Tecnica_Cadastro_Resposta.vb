@@ -55,6 +55,7 @@ Public Class frm_Chamada_Tecnica_Cadastro_Resposta
         Dim BODY As String = ""
         Dim sr As StreamReader = New StreamReader(assembly.GetManifestResourceStream("dalroLor.email_Chamados.htm"), System.Text.Encoding.UTF7)
         BODY = sr.ReadToEnd
+        sr.Close()
 
         Dim smtp As New System.Net.Mail.SmtpClient("smtp.suporte.example", "587")
         smtp.EnableSsl = False
@@ -489,7 +490,7 @@ Public Class frm_Chamada_Tecnica_Cadastro_Resposta
 
                     If .State = 1 Then .Close()
 
-                    SQL = "SELECT * FROM DBO.TBL_CHAMADOS WHERE (CD_CHAMADO = 0)"
+                    SQL = "SELECT * FROM DBO.TBL_CHAMADOS_MOVIMENTACAO_ANEXOS WHERE (CD_CHAMADO = 0)"
                     .Open(SQL, , CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
 
                     SQL = String.Empty
@@ -524,6 +525,7 @@ Public Class frm_Chamada_Tecnica_Cadastro_Resposta
 
 
         Catch ex As Exception
+            Throw
         End Try
     End Sub
     Private Sub frm_Chamada_Tecnica_Cadastro_Resposta_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
