@@ -104,7 +104,7 @@ Partial Public Class frm_ClassificacaoTributaria_IBS_CBS
 
                             Habilita_Campo(1, Me)
                             btn_Salvar.Enabled = True
-                            btn_Excluir.Enabled = True
+                            btn_Excluir.Enabled = False
                             txt_DescCampo = ""
 
                         Else
