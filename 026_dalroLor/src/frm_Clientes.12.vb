@@ -405,7 +405,9 @@ Partial Public Class frm_Clientes
                     filiaisAgrupadas.Append($"Permitida nas filiais: {Replace(CStr(tabela!DS_FILIAL_ENTIDADE.Value), ";", ",")}")
                 End If
 
-                If Not X_Permitir_Entidade_Duplicada Then
+                If tabela!CD_ENTIDADE.Value.ToString() = txt_Codigo.Text Then
+                    Return False
+                ElseIf Not X_Permitir_Entidade_Duplicada Then
 
                     MsgBox("NÚMERO DE DOCUMENTO DE VIAJANTE JÁ CADASTRADO. PARA A ENTIDADE: " & tabela!CD_ENTIDADE.Value & " - " & tabela!DS_ENTIDADE.Value & Chr(13) & filiaisAgrupadas.ToString & "", MsgBoxStyle.Exclamation, My.Application.Info.Title)
 
