@@ -51,6 +51,16 @@ Partial Public Class frm_Clientes
             ' allowed.
             If IsNumeric(txt_Forma_Pagamento.Text) Then
 
+                If Trim(txt_Forma_Pagamento.Text) Like "*[!0-9]*" Then
+
+                    Call Provider_Erro(frm_Principal.ErrorProvider, txt_Forma_Pagamento, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
+
+                    e.Cancel = True
+
+                    Exit Sub
+
+                End If
+
                 ' The status text is set and DoEvents lets it repaint before the query blocks the
                 ' UI thread.
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Forma de Pagamento."
@@ -643,6 +653,8 @@ Partial Public Class frm_Clientes
     ''' </summary>
     Private Sub btn_Gerar_Contas_Clientes_Click(sender As Object, e As EventArgs) Handles btn_Gerar_Contas_Clientes.Click
 
+        Dim ObjAdo As Recordset = Nothing
+
         Try
 
             ' DefaultButton2 makes "No" the default button, so pressing Enter on the prompt does
@@ -656,7 +668,7 @@ Partial Public Class frm_Clientes
             frm_Principal.st_Status.Text = "Aguarde... Gerando Contas."
             Application.DoEvents()
 
-            Dim ObjAdo As New Recordset
+            ObjAdo = New Recordset
 
             With ObjAdo
                 .ActiveConnection = CnBanco
@@ -709,6 +721,8 @@ Partial Public Class frm_Clientes
             Application.DoEvents()
 
         Catch Ex As Exception
+
+            Fechar_Recordset(ObjAdo)
 
             Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
 
