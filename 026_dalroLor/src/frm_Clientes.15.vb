@@ -8,6 +8,7 @@ Partial Public Class frm_Clientes
     ''' pass runs only after confirmation.
     ''' </summary>
     Private Sub btn_Mascara_IE_Click(sender As System.Object, e As System.EventArgs) Handles btn_Mascara_IE.Click
+        Dim Rst As New ADODB.Recordset
         Try
             ' Button 2 (No) is the default, so pressing Enter on this prompt cancels. Confirming
             ' rewrites NR_IE for every customer row that passes the filter below.
@@ -18,7 +19,6 @@ Partial Public Class frm_Clientes
             Application.DoEvents()
 
             Dim sSql As String
-            Dim Rst As New ADODB.Recordset
 
             With Rst
                 .ActiveConnection = CnBanco
@@ -40,11 +40,12 @@ Partial Public Class frm_Clientes
                     While Not .EOF
                         ' Rows are skipped when NR_IE is "ISENTO" or blank, or when DS_UF is
                         ' blank. And (not AndAlso) evaluates all three Trim calls on every row.
-                        If (Trim(.Fields("NR_IE").Value) <> "ISENTO") And (Trim(.Fields("NR_IE").Value) <> "") And (Trim(.Fields("DS_UF").Value) <> "") Then
+                        If (Trim(Convert.ToString(.Fields("NR_IE").Value)) <> "ISENTO") And (Trim(Convert.ToString(.Fields("NR_IE").Value)) <> "") And (Trim(Convert.ToString(.Fields("DS_UF").Value)) <> "") Then
                             .Fields("NR_IE").Value = Mascara_IE(.Fields("DS_UF").Value, .Fields("NR_IE").Value)
                             ' Each row is saved as soon as it is reformatted. If an error occurs
                             ' partway, earlier rows stay saved. Control then jumps to Catch, so
-                            ' Close, the success message and the "Pronto." status are all skipped.
+                            ' the success message and the "Pronto." status are skipped, and Catch
+                            ' closes the recordset.
                             .Update()
                         End If
                         .MoveNext()
@@ -61,6 +62,8 @@ Partial Public Class frm_Clientes
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            If Rst IsNot Nothing AndAlso Rst.State = ObjectStateEnum.adStateOpen AndAlso Rst.EditMode <> EditModeEnum.adEditNone Then Rst.CancelUpdate()
+            Fechar_Recordset(Rst)
         End Try
     End Sub
 
