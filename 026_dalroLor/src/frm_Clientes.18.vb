@@ -138,7 +138,7 @@ Partial Public Class frm_Clientes
         End Try
     End Sub
 
-    Private Sub txt_DDD_Trabalho_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DDD.GotFocus
+    Private Sub txt_DDD_Trabalho_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DDD_Trabalho.GotFocus
         Call ComFocus(Me, txt_DDD_Trabalho, "Número do DDD de Trabalho.")
     End Sub
     ''' <summary>
@@ -147,7 +147,7 @@ Partial Public Class frm_Clientes
     Private Sub txt_DDD_Trabalho_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_DDD.KeyPress, txt_DDD_Trabalho.KeyPress
         e.KeyChar = ChrW(Numeros(AscW(e.KeyChar)))
     End Sub
-    Private Sub txt_DDD_Trabalho_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DDD.LostFocus
+    Private Sub txt_DDD_Trabalho_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DDD_Trabalho.LostFocus
         Call SemFocus(Me, txt_DDD_Trabalho)
     End Sub
 
@@ -206,13 +206,13 @@ Partial Public Class frm_Clientes
         End Try
     End Sub
 
-    Private Sub txt_NrDDD_Residencia_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DDD.GotFocus
+    Private Sub txt_NrDDD_Residencia_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_NrDDD_Residencia.GotFocus
         Call ComFocus(Me, txt_NrDDD_Residencia, "Número do DDD Residêncial.")
     End Sub
     Private Sub txt_NrDDD_Residencia_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_DDD.KeyPress, txt_NrDDD_Residencia.KeyPress
         e.KeyChar = ChrW(Numeros(AscW(e.KeyChar)))
     End Sub
-    Private Sub txt_NrDDD_Residencia_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DDD.LostFocus
+    Private Sub txt_NrDDD_Residencia_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_NrDDD_Residencia.LostFocus
         Call SemFocus(Me, txt_NrDDD_Residencia)
     End Sub
 
