@@ -131,7 +131,7 @@ Partial Public Class frm_Clientes
         Call SemFocus(Me, txt_Bairro_Trabalho_Conjuge, 1)
     End Sub
 
-    Private Sub txt_NrDDD_Trabalho_Conjuge_GotFocus(sender As Object, e As System.EventArgs) Handles txt_DDD.GotFocus
+    Private Sub txt_NrDDD_Trabalho_Conjuge_GotFocus(sender As Object, e As System.EventArgs) Handles txt_NrDDD_Trabalho_Conjuge.GotFocus
         Call ComFocus(Me, txt_NrDDD_Trabalho_Conjuge, "Número do DDD Trabalho.", 0)
     End Sub
 
@@ -142,7 +142,7 @@ Partial Public Class frm_Clientes
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_NrDDD_Trabalho_Conjuge_LostFocus(sender As Object, e As System.EventArgs) Handles txt_DDD.LostFocus
+    Private Sub txt_NrDDD_Trabalho_Conjuge_LostFocus(sender As Object, e As System.EventArgs) Handles txt_NrDDD_Trabalho_Conjuge.LostFocus
         Call SemFocus(Me, txt_NrDDD_Trabalho_Conjuge, 1)
     End Sub
 
