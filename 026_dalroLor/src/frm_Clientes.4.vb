@@ -85,6 +85,7 @@ Partial Public Class frm_Clientes
                   " FROM DBO.TBL_EMPRESAS " & _
                   "WHERE CD_EMPRESA = " & Codigo_Empresa
             Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Tb, Sql)
+            Try
             Sql = ""
             ' An empty result or a Null flag raises here and goes to Trata_Erros. Both settings
             ' then keep their previous values.
@@ -98,8 +99,10 @@ Partial Public Class frm_Clientes
                 Cod_Conta_CTB_Adto_Cliente = ""
             End If
 
+            Finally
             'Deletando recordset.
-            Tabela.Close()
+            Fechar_Recordset(Tabela)
+            End Try
             Tb = Nothing
             Tabela = Nothing
 
