@@ -50,8 +50,8 @@ Partial Public Class frm_Clientes
                 Sql = String.Empty
 
                 ' The test uses <= 0 so that -1 also ends here. ADO returns -1 when it cannot
-                ' report a count for the cursor. On this path the status bar is not set back to
-                ' "Pronto.", and X_Localizou is left as it was.
+                ' report a count for the cursor. On this path Controla_Botoes sets the status bar back
+                ' to "Pronto.", and X_Localizou is left as it was.
                 If .RecordCount <= 0 Then
                     Controla_Botoes(4)
                     Exit Sub
