@@ -211,11 +211,11 @@ Termina:
 
     Private Sub Carrega_Configuracoes_Empresa()
         'Esta função Carrega as Configurações da Empresa.
+        Dim TbTemp As Recordset = New RecordsetClass
         Try
             frm_Principal.st_Status.Text = "Aguarde... Carregando Configurações Empresa."
             Application.DoEvents()
 
-            Dim TbTemp As Recordset = New RecordsetClass
             Dim Sql As String
 
             TbTemp.ActiveConnection = ConexaoBd.CnBanco
@@ -245,6 +245,7 @@ Termina:
 
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            Fechar_Recordset(TbTemp)
             Exit Sub
         End Try
     End Sub
