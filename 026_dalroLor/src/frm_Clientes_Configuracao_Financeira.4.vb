@@ -105,13 +105,15 @@ Partial Public Class frm_Clientes_Configuracao_Financeira
 
                         Sql = "SELECT DS_ENTIDADE FROM DBO.TBL_ENTIDADES WHERE (CD_ENTIDADE = " & txt_Vendedor.Text & ")"
 
-                        Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, 0, TbVendedor, Sql)
+                        Try
+                            Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, 0, TbVendedor, Sql)
 
-                        Sql = String.Empty
+                            Sql = String.Empty
 
-                        lbl_Vendedor.Text = .Fields("DS_ENTIDADE").Value
-
-                        .Close()
+                            If Not .EOF AndAlso Not IsDBNull(.Fields("DS_ENTIDADE").Value) Then lbl_Vendedor.Text = .Fields("DS_ENTIDADE").Value
+                        Finally
+                            Fechar_Recordset(TbVendedor)
+                        End Try
 
                         TbVendedor = Nothing
                     End With
