@@ -43,10 +43,8 @@ Partial Public Class frm_Clientes_Configuracao_Financeira
                     ' is emptied.
                     e.Cancel = True
                 Else
-                    ' A NULL description cannot be converted to String and raises an error. The
-                    ' Catch below then handles it without setting e.Cancel, so focus leaves the
-                    ' field.
-                    lbl_Tabela_Preco.Text = Rst.Fields("DS_TABELA_PRECO").Value
+                    ' A NULL description is shown as an empty label.
+                    lbl_Tabela_Preco.Text = If(IsDBNull(Rst.Fields("DS_TABELA_PRECO").Value), "", CStr(Rst.Fields("DS_TABELA_PRECO").Value))
                     Provider_Erro(frm_Principal.ErrorProvider, txt_Tabela_Preco, "", ErrorIconAlignment.MiddleLeft)
                 End If
 
