@@ -205,7 +205,7 @@ Partial Public Class frm_Clientes_Eventos
         Catch ex As Exception
             ' Discards the pending AddNew or field changes on the shared recordset. Otherwise the
             ' next Gravar would start in the middle of the failed edit.
-            TbEntidadeEvento.CancelUpdate() 'Atenção importante neste caminho
+            If TbEntidadeEvento.State <> ADODB.ObjectStateEnum.adStateClosed Then TbEntidadeEvento.CancelUpdate() 'Atenção importante neste caminho
 
             Trata_Erros(ex.Message + vbNewLine & "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
