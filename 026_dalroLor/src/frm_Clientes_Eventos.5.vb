@@ -43,9 +43,9 @@ Partial Public Class frm_Clientes_Eventos
                 X_sql = String.Empty
 
                 If .RecordCount > 0 Then
-                    X_Carteira = If(IsDBNull(.Fields("CD_CARTEIRA").Value) = True, "NULL", .Fields("CD_CARTEIRA").Value)
+                    X_Carteira = If(IsDBNull(.Fields("CD_CARTEIRA").Value) = True, "", .Fields("CD_CARTEIRA").Value)
 
-                    X_Forma_Pagamento = If(IsDBNull(.Fields("CD_FORMA_PAGAMENTO").Value) = True, "NULL", .Fields("CD_FORMA_PAGAMENTO").Value)
+                    X_Forma_Pagamento = If(IsDBNull(.Fields("CD_FORMA_PAGAMENTO").Value) = True, "", .Fields("CD_FORMA_PAGAMENTO").Value)
 
                     X_Frete = If(IsDBNull(.Fields("CD_FRETE").Value) = True, "NULL", .Fields("CD_FRETE").Value)
 
@@ -62,12 +62,13 @@ Partial Public Class frm_Clientes_Eventos
                         .Close()
                         X_sql = "Select CD_FRETE FROM TBL_CONFIGURACOES_ORCAMENTOS where CD_EMPRESA =" & Codigo_Empresa & " And cd_filial = " & Codigo_Filial
                         Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, rsDados, X_sql)
-                        X_Frete = .Fields("CD_FRETE").Value.ToString
+                        If .RecordCount > 0 Then X_Frete = .Fields("CD_FRETE").Value.ToString
                         X_sql = String.Empty
                         .Close()
                     End If
                 End If
 
+                If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
                 rsDados = Nothing
             End With
 
@@ -124,6 +125,7 @@ Partial Public Class frm_Clientes_Eventos
 
                 If .RecordCount > 0 Then
                     MsgBox("Atenção! Ordem de Serviço já Gerada com essa Nota!" & vbCrLf & "Código do Lançamento da Ordem de Serviço: " & .Fields("CD_ORDEM").Value, vbExclamation, My.Application.Info.Title)
+                    .Close()
                     Exit Sub
                 End If
 
