@@ -94,13 +94,14 @@ Partial Public Class frm_Clientes_Eventos
                             .Close()
                             sSQL = "Select CD_FRETE FROM TBL_CONFIGURACOES_ORCAMENTOS where CD_EMPRESA =" & Codigo_Empresa & " And cd_filial = " & Codigo_Filial
                             Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbEntidade, sSQL)
-                            xFrete = .Fields("CD_FRETE").Value.ToString()
+                            xFrete = If(.RecordCount > 0, .Fields("CD_FRETE").Value.ToString(), "")
                             sSQL = vbNullString
                             .Close()
                         End If
                     End If
                 End With
             End With
+            If TbEntidade.State = 1 Then TbEntidade.Close()
             TbEntidade = Nothing
 
             'Parte 2
@@ -182,6 +183,7 @@ Partial Public Class frm_Clientes_Eventos
                 If .RecordCount > 0 Then
                     ' 48 shows the exclamation icon.
                     MsgBox("Atenção! Orcamento já Gerado com essa Nota!" & vbNewLine & "Código do Lançamento do Pedido: " & .Fields("CD_ORCAMENTO").Value, 48, My.Application.Info.Title)
+                    .Close()
                     Exit Sub
                 End If
 
@@ -224,7 +226,7 @@ Partial Public Class frm_Clientes_Eventos
             frm_Principal.st_Status.Text = "Aguarde Gerando Cabecalho Orçamento."
             Application.DoEvents()
 
-            xDt_Emissao = If(String.IsNullOrEmpty(txt_DtEvento.Text) Or Not IsDate(txt_DtEvento.Text), Busca_DataHora_Servidor(1), DateTime.ParseExact(txt_DtEvento.Text, "dd/MM/yyyy", Nothing))
+            xDt_Emissao = If(String.IsNullOrEmpty(txt_DtEvento.Text) Or Not IsDate(txt_DtEvento.Text), Busca_DataHora_Servidor(1), CDate(txt_DtEvento.Text))
 
             Dim xData_Servidor As String = Busca_DataHora_Servidor(1)
 
@@ -262,6 +264,9 @@ Partial Public Class frm_Clientes_Eventos
             ' This runs before the commit, so it belongs to the same transaction as the quote.
             Call GravarMD5(String.Format("CD_ORCAMENTO = {0}", xCD_Orcamento), "TBL_ORCAMENTOS", "")
 
+            'Parte 5
+            CnBanco.Execute("UPDATE DBO.TBL_ENTIDADES_EVENTOS SET CD_ORCAMENTO = '" & xCD_Orcamento & "' WHERE CD_EVENTO = " & xCD_Evento.ToString() & " AND CD_ENTIDADE = " & xCD_Entidade.ToString())
+
 
             'Parte 12
             'Parte 13
@@ -271,8 +276,6 @@ Partial Public Class frm_Clientes_Eventos
             End If
 
             Call Loading_Fim(False)
-            'Parte 5
-            CnBanco.Execute("UPDATE DBO.TBL_ENTIDADES_EVENTOS SET CD_ORCAMENTO = '" & xCD_Orcamento & "' WHERE CD_EVENTO = " & xCD_Evento.ToString() & " AND CD_ENTIDADE = " & xCD_Entidade.ToString())
             MsgBox("ORÇAMENTO GERADO COM SUCESSO, CÓDIGO DE LANÇAMENTO: " & xCD_Orcamento, 64 + 0, My.Application.Info.Title)
             xCD_Orcamento = Nothing
             'Parte 14
