@@ -298,9 +298,8 @@ Partial Public Class frm_Clientes_Eventos
                                        System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                     e.Cancel = True
                 Else
-                    ' If DS_ORIGEM_EVENTOS is NULL, assigning it to Text raises a cast error. The
-                    ' Catch reports it and e.Cancel stays False.
-                    lbl_Origem.Text = rsSQL_Box.Fields("DS_ORIGEM_EVENTOS").Value
+                    ' If DS_ORIGEM_EVENTOS is NULL, the description is shown blank.
+                    lbl_Origem.Text = rsSQL_Box.Fields("DS_ORIGEM_EVENTOS").Value.ToString()
                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_Origem_Evento, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                 End If
 
@@ -461,7 +460,7 @@ Partial Public Class frm_Clientes_Eventos
                                                        System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                                     e.Cancel = True
                                 Else
-                                    lbl_Tipo_Evento.Text = rsSQL_Box_2.Fields("DS_TIPO_EVENTOS").Value
+                                    lbl_Tipo_Evento.Text = rsSQL_Box_2.Fields("DS_TIPO_EVENTOS").Value.ToString()
                                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_Tipo_Evento, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                                 End If
 
@@ -496,7 +495,7 @@ Partial Public Class frm_Clientes_Eventos
                                                System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                             e.Cancel = True
                         Else
-                            lbl_Tipo_Evento.Text = rsSQL_Box_2.Fields("DS_TIPO_EVENTOS").Value
+                            lbl_Tipo_Evento.Text = rsSQL_Box_2.Fields("DS_TIPO_EVENTOS").Value.ToString()
                             Call Provider_Erro(frm_Principal.ErrorProvider, txt_Tipo_Evento, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                         End If
 
@@ -540,7 +539,7 @@ Partial Public Class frm_Clientes_Eventos
                                            System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
                     Else
-                        lbl_Tipo_Evento.Text = rsSQL_Box_2.Fields("DS_TIPO_EVENTOS").Value
+                        lbl_Tipo_Evento.Text = rsSQL_Box_2.Fields("DS_TIPO_EVENTOS").Value.ToString()
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_Tipo_Evento, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                     End If
 
