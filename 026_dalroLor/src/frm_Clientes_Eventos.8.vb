@@ -175,6 +175,7 @@ Partial Public Class frm_Clientes_Eventos
 
                 ' No matching row clears every contact detail before the error icon is shown, so
                 ' stale phone and e-mail values never remain.
+                Try
                 If Rst.RecordCount = 0 Then
 
                     txt_Contato_Digitado.Text = ""
@@ -192,9 +193,9 @@ Partial Public Class frm_Clientes_Eventos
 
                 Else
 
-                    txt_Nr_DDD.Text = Rst.Fields("NR_DDD").Value
-                    txt_Nr_Telefone.Text = Rst.Fields("NR_TELEFONE").Value
-                    txt_Email.Text = Rst.Fields("DS_EMAIL").Value
+                    txt_Nr_DDD.Text = Convert.ToString(Rst.Fields("NR_DDD").Value)
+                    txt_Nr_Telefone.Text = Convert.ToString(Rst.Fields("NR_TELEFONE").Value)
+                    txt_Email.Text = Convert.ToString(Rst.Fields("DS_EMAIL").Value)
 
                     txt_Contato_Digitado.Text = Rst.Fields("DS_CONTATO").Value
 
@@ -203,7 +204,9 @@ Partial Public Class frm_Clientes_Eventos
 
                 End If
 
-                Rst.Close()
+                Finally
+                    If Rst.State <> ObjectStateEnum.adStateClosed Then Rst.Close()
+                End Try
                 Rst = Nothing
 
             Else
