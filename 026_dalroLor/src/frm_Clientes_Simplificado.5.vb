@@ -78,10 +78,9 @@ Partial Public Class frm_Clientes_Simplificado
                 If Not IsDBNull(.Fields("DS_OBS").Value) Then txt_OBS.Text = .Fields("DS_OBS").Value
                 If Not IsDBNull(.Fields("DS_COMPLEMENTO").Value) Then txt_Complemento.Text = .Fields("DS_COMPLEMENTO").Value
                 If Not IsDBNull(.Fields("CD_OPERADORA").Value) Then txt_Operadora_Celular.Text = .Fields("CD_OPERADORA").Value
-                ' These two fields are read without a null check. A Null here throws, and the
-                ' catch skips the salesperson lookup and every relationship label below.
-                cmb_Indicador_Inscricao_Estadual.SelectedIndex = Convert.ToInt32(.Fields("NR_INDICADOR_INSC_ESTADUAL").Value)
-                X_ESTRANGEIRA = CType(.Fields("X_ESTRANGEIRA").Value, Boolean)
+                ' A Null indicator leaves the combo as it was; a Null foreign flag reads as not foreign.
+                If Not IsDBNull(.Fields("NR_INDICADOR_INSC_ESTADUAL").Value) Then cmb_Indicador_Inscricao_Estadual.SelectedIndex = Convert.ToInt32(.Fields("NR_INDICADOR_INSC_ESTADUAL").Value)
+                X_ESTRANGEIRA = Not IsDBNull(.Fields("X_ESTRANGEIRA").Value) AndAlso CType(.Fields("X_ESTRANGEIRA").Value, Boolean)
 
                 ' The salesperson name is only fetched when the code loaded above is numeric.
                 If IsNumeric(txt_Vendedor.Text) Then
@@ -95,7 +94,7 @@ Partial Public Class frm_Clientes_Simplificado
                         Ds_Sql = "SELECT DS_ENTIDADE FROM DBO.TBL_ENTIDADES WHERE (CD_ENTIDADE = " & txt_Vendedor.Text & ")"
                         Abrir_RecordSet(MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbVendedor, Ds_Sql)
                         Ds_Sql = String.Empty
-                        lbl_Vendedor.Text = .Fields("DS_ENTIDADE").Value()
+                        If Not .EOF AndAlso Not IsDBNull(.Fields("DS_ENTIDADE").Value) Then lbl_Vendedor.Text = .Fields("DS_ENTIDADE").Value()
                         .Close()
                         TbVendedor = Nothing
 
