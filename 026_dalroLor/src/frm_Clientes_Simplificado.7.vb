@@ -275,6 +275,7 @@ Partial Public Class frm_Clientes_Simplificado
                                 Call SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Editar) & "}")
                             End If
 
+                            .Close()
                             Verifica_CNPJ_CPF_Duplicado = True
                             Exit Function
                         Else
@@ -282,6 +283,7 @@ Partial Public Class frm_Clientes_Simplificado
                             ' no duplicate.
                             btn_Editar.Enabled = True
                             Call SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Editar) & "}")
+                            .Close()
                             Verifica_CNPJ_CPF_Duplicado = False
                             Exit Function
                         End If
