@@ -78,9 +78,10 @@ Partial Public Class frm_Comissao_Manutencao
             If IsNumeric(txt_SubGrupo.Text) Then strFiltros = strFiltros & " AND (CD_SUBGRUPO = " & txt_SubGrupo.Text & ")"
             If IsNumeric(txt_Marca.Text) Then strFiltros = strFiltros & " AND (CD_MARCA = " & txt_Marca.Text & ")"
             If IsNumeric(txt_Vendedor.Text) Then strFiltros = strFiltros & " AND (CD_VENDEDOR = " & txt_Vendedor.Text & ") "
-            ' The date range is added only when the final date parses. Both ends are sent as
+            ' The date range is added only when the final date parses; a start date that does not
+            ' parse takes the final date, as the date fields do. Both ends are sent as
             ' yyyy-MM-dd literals, and BETWEEN includes both days.
-            If IsDate(txt_DtEmissao_Final.Text) Then strFiltros = strFiltros & " AND (CONVERT(DATE, DT_EMISSAO, 102) BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtEmissao_Inicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtEmissao_Final.Text), "yyyy-MM-dd") & "', 102))"
+            If IsDate(txt_DtEmissao_Final.Text) Then strFiltros = strFiltros & " AND (CONVERT(DATE, DT_EMISSAO, 102) BETWEEN CONVERT(DATETIME, '" & Format(CDate(If(IsDate(txt_DtEmissao_Inicial.Text), txt_DtEmissao_Inicial.Text, txt_DtEmissao_Final.Text)), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtEmissao_Final.Text), "yyyy-MM-dd") & "', 102))"
 
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Notas de Venda."
             Application.DoEvents()
