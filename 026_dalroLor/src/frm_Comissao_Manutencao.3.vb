@@ -119,7 +119,7 @@ Partial Public Class frm_Comissao_Manutencao
                                                 & " AND CD_USUARIO  = " & Codigo_Usuario)
                                 CnBanco.Execute("UPDATE DBO.TMP_MANUTENCAO_COMISSAO_FATURAMENTO" _
                                                 & " SET " _
-                                                & " PR_COMISSAO = (VL_COMISSAO / (VL_TOTAL ))*100" _
+                                                & " PR_COMISSAO = CASE WHEN VL_TOTAL = 0 THEN 0 ELSE (VL_COMISSAO / (VL_TOTAL ))*100 END" _
                                                 & " WHERE CD_ID = " & dgv_Pesquisa.Rows(Item_Grade).Cells("CD_ID").Value & "" _
                                                 & " AND CD_USUARIO  = " & Codigo_Usuario)
 
@@ -127,7 +127,7 @@ Partial Public Class frm_Comissao_Manutencao
                                 ' The value is set absolutely before the rate is derived, so the
                                 ' order matters.
                                 CnBanco.Execute(String.Format("UPDATE TMP_MANUTENCAO_COMISSAO_FATURAMENTO SET VL_COMISSAO = ({0}) WHERE CD_ID = {1} AND CD_USUARIO  = {2}", Format$(CDbl(txt_Para.Text), "Standard").Replace(".", "").Replace(",", "."), dgv_Pesquisa.Rows(Item_Grade).Cells("CD_ID").Value, Codigo_Usuario))
-                                CnBanco.Execute(String.Format("UPDATE TMP_MANUTENCAO_COMISSAO_FATURAMENTO SET PR_COMISSAO = (VL_COMISSAO / (VL_TOTAL ))*100 WHERE CD_ID = {0} AND CD_USUARIO = {1}", dgv_Pesquisa.Rows(Item_Grade).Cells("CD_ID").Value, Codigo_Usuario))
+                                CnBanco.Execute(String.Format("UPDATE TMP_MANUTENCAO_COMISSAO_FATURAMENTO SET PR_COMISSAO = CASE WHEN VL_TOTAL = 0 THEN 0 ELSE (VL_COMISSAO / (VL_TOTAL ))*100 END WHERE CD_ID = {0} AND CD_USUARIO = {1}", dgv_Pesquisa.Rows(Item_Grade).Cells("CD_ID").Value, Codigo_Usuario))
                             Case "Vendedor"
                                 CnBanco.Execute("UPDATE DBO.TMP_MANUTENCAO_COMISSAO_FATURAMENTO" _
                                                 & " SET " _
