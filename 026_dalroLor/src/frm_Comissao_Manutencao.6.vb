@@ -95,7 +95,8 @@ Partial Public Class frm_Comissao_Manutencao
             If Not IsNumeric(Pr_Comissao) Then Pr_Comissao = 0
             If Not IsNumeric(Vl_Total) Then Vl_Total = 0
 
-            ' Both branches can run on one edit. Vl_Comissao still holds the value read before
+            ' Both branches can run on one edit, except an edit to PR_COMISSAO, which skips the
+            ' second. Vl_Comissao still holds the value read before
             ' this branch rewrote the cell, so when both are positive the second UPDATE is the one
             ' left in the table.
             If CDbl(Pr_Comissao) > 0 Then
@@ -114,7 +115,7 @@ Partial Public Class frm_Comissao_Manutencao
                                           " AND CD_USUARIO  = " & Codigo_Usuario)
             End If
 
-            If CDbl(Vl_Comissao) > 0 Then
+            If CDbl(Vl_Comissao) > 0 AndAlso dgv_Pesquisa.Columns(e.ColumnIndex).Name <> "PR_COMISSAO" Then
                 ' Percentage is the amount over the item total, rounded to 2 places. Example:
                 ' 61.73 / 1234.56 * 100 gives 5.0002, stored as 5.
                 dgv_Pesquisa.CurrentRow.Cells("PR_COMISSAO").Value = Math.Round(CDbl(Vl_Comissao) / CDbl(Vl_Total) * 100, 2)
