@@ -128,6 +128,7 @@ Partial Public Class frm_Compras_Configuracoes
                 End With
             Else
                 txt_Tipo_Atendimento.Text = ""
+                lbl_Tipo_Atendimento.Text = ""
                 Provider_Erro(frm_Principal.ErrorProvider, txt_Tipo_Atendimento, "Código do Tipo de Atendimento é Obrigatório.", ErrorIconAlignment.MiddleLeft)
             End If
 
