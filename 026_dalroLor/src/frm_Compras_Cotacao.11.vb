@@ -60,13 +60,17 @@ Partial Public Class frm_Compras_Cotacao
                            "Atualização não pode ser Realizada",
                            MsgBoxStyle.Exclamation,
                            My.Application.Info.Title)
+                    RdoTmp.Close()
                     Exit Sub
                 Else
                     If MsgBox("Confirma Atualizar o Valor da Cotação?" & vbNewLine &
                               "Data Última Cotação: " & Format(CDate(RdoTmp.Fields("DT_COTACAO").Value), "dd/MM/yyyy") & vbNewLine &
                               "Valor Última Cotação: " & Format(CDbl(RdoTmp.Fields("VL_COTACAO").Value), "#,####0.0000"),
                               MsgBoxStyle.Question Or MsgBoxStyle.YesNo,
-                              My.Application.Info.Title) = MsgBoxResult.No Then Exit Sub
+                              My.Application.Info.Title) = MsgBoxResult.No Then
+                        RdoTmp.Close()
+                        Exit Sub
+                    End If
 
                     ' The rate is kept as text because RdoTmp is closed and reopened for the items
                     ' query below. Its field can no longer be read after that.
