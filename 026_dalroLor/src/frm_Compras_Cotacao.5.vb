@@ -3,7 +3,7 @@ Partial Public Class frm_Compras_Cotacao
 
     ''' <summary>
     ''' Fills the screen from the view row whose CD_COTACAO equals Codigo_Pesquisado. A code of 0
-    ''' does nothing, and a code with no row only sets the buttons to state 4.
+    ''' does nothing, and a code with no row sets the buttons to state 4 and clears the loading state.
     ''' </summary>
     Private Sub Localizar()
         Try
@@ -35,7 +35,7 @@ Partial Public Class frm_Compras_Cotacao
                 ' Cleared so that a later call made without a new code stops at the first check.
                 Codigo_Pesquisado = Nothing
                 ssql = String.Empty
-                If .RecordCount <= 0 Then Call Controla_Botoes(4) : Exit Sub
+                If .RecordCount <= 0 Then Call Controla_Botoes(4) : Call Loading_Principal(False) : frm_Principal.st_Status.Text = "Pronto." : Exit Sub
 
                 ' IsNumeric is False for DBNull, so a null column leaves the control untouched.
                 ' The IsDBNull and IsDate tests below work the same way, so each control keeps
