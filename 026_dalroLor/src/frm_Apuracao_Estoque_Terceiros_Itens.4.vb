@@ -268,7 +268,7 @@ Partial Public Class frm_Apuracao_Estoque_Terceiros_Itens
 
                 .Fields("CD_USUARIOAT").Value = Codigo_Usuario
                 ApuracaoEstoqueItem.Cd_UsuarioAt = .Fields("CD_USUARIOAT").Value
-                .Fields("DT_CADASTRO").Value = Busca_DataHora_Servidor(4)
+                If Not IsNumeric(lbl_ID.Text) Then .Fields("DT_CADASTRO").Value = Busca_DataHora_Servidor(4)
                 ApuracaoEstoqueItem.Dt_Cadastro = .Fields("DT_CADASTRO").Value
 
                 .Fields("CD_MATERIAL").Value = txt_Produto.Text
