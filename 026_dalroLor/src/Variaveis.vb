@@ -57,7 +57,7 @@ Public Module Variaveis
     Public Cd_SPID_BD As Int32
     Public Cod_Grupo_Usuario As String = ""
     Public Cod_Status_Situacao_Faturamento_Orcamento As Int64
-    Public Cod_Usuario_Autorizou_Desconto As Int64
+    Public Cod_Usuario_Autorizou_Desconto As String
     Public Codigo_Campo As Int32
     Public Codigo_Cliente As String
     Public Codigo_Empresa As Int64
