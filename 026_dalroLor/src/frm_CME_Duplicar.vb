@@ -108,6 +108,7 @@ Public Class frm_CME_Duplicar
     Private Sub btn_Executar_Click(sender As Object, e As System.EventArgs) Handles btn_Executar.Click
 
         Dim TbFiliais As New Recordset
+        Dim TbCME As New Recordset
 
         Try
 
@@ -148,7 +149,6 @@ Public Class frm_CME_Duplicar
                 Query = String.Empty
             End With
 
-            Dim TbCME As New Recordset
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Naturezas de Estoque Empresa de Origem."
             Application.DoEvents()
 
@@ -462,6 +462,7 @@ Public Class frm_CME_Duplicar
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, Name, Nothing)
         Finally
             Fechar_Recordset(TbFiliais)
+            Fechar_Recordset(TbCME)
         End Try
 
     End Sub
