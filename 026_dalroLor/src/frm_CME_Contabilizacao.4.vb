@@ -10,6 +10,7 @@ Partial Public Class frm_CME_Contabilizacao
     ''' here usually belongs in all of them.
     ''' </summary>
     Private Sub txt_Compras_COFINS_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Compras_COFINS.Validating
+        Dim Rst As ADODB.Recordset = Nothing
         Try
             ' When the text equals Variaveis.txt_DescCampo, nothing below runs, so the label and
             ' error icon keep whatever state they already had.
@@ -23,7 +24,7 @@ Partial Public Class frm_CME_Contabilizacao
                     ' DoEvents lets the status text repaint before the query blocks the UI thread.
                     Application.DoEvents()
 
-                    Dim Rst As New ADODB.Recordset
+                    Rst = New ADODB.Recordset
                     Dim Sql As String
 
                     With Rst
@@ -71,6 +72,7 @@ Partial Public Class frm_CME_Contabilizacao
             ' Any failure from the connection, query or field read lands here. e.Cancel is left as
             ' it was, so an error raised before the row check does not hold focus in the box.
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            Fechar_Recordset(Rst)
         End Try
     End Sub
     Private Sub txt_Compras_Funrural_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Compras_Funrural.GotFocus
@@ -106,13 +108,14 @@ Partial Public Class frm_CME_Contabilizacao
     ''' focus here.
     ''' </summary>
     Private Sub txt_Compras_Funrural_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Compras_Funrural.Validating
+        Dim Rst As ADODB.Recordset = Nothing
         Try
             If txt_Compras_Funrural.Text <> Variaveis.txt_DescCampo Then
                 If IsNumeric(txt_Compras_Funrural.Text) Then
                     frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela Contábil Compras Funrural."
                     Application.DoEvents()
 
-                    Dim Rst As New ADODB.Recordset
+                    Rst = New ADODB.Recordset
                     Dim Sql As String
 
                     With Rst
@@ -145,6 +148,7 @@ Partial Public Class frm_CME_Contabilizacao
             End If
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            Fechar_Recordset(Rst)
         End Try
     End Sub
     Private Sub txt_Compras_ICMS_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Compras_ICMS.GotFocus
@@ -173,13 +177,14 @@ Partial Public Class frm_CME_Contabilizacao
     ''' here.
     ''' </summary>
     Private Sub txt_Compras_ICMS_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Compras_ICMS.Validating
+        Dim Rst As ADODB.Recordset = Nothing
         Try
             If txt_Compras_ICMS.Text <> Variaveis.txt_DescCampo Then
                 If IsNumeric(txt_Compras_ICMS.Text) Then
                     frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela Contábil Compras ICMS."
                     Application.DoEvents()
 
-                    Dim Rst As New ADODB.Recordset
+                    Rst = New ADODB.Recordset
                     Dim Sql As String
 
                     With Rst
@@ -212,6 +217,7 @@ Partial Public Class frm_CME_Contabilizacao
             End If
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            Fechar_Recordset(Rst)
         End Try
     End Sub
     Private Sub txt_Compras_IPI_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Compras_IPI.GotFocus
@@ -240,13 +246,14 @@ Partial Public Class frm_CME_Contabilizacao
     ''' here.
     ''' </summary>
     Private Sub txt_Compras_IPI_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Compras_IPI.Validating
+        Dim Rst As ADODB.Recordset = Nothing
         Try
             If txt_Compras_IPI.Text <> Variaveis.txt_DescCampo Then
                 If IsNumeric(txt_Compras_IPI.Text) Then
                     frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela Contábil Compras IPI."
                     Application.DoEvents()
 
-                    Dim Rst As New ADODB.Recordset
+                    Rst = New ADODB.Recordset
                     Dim Sql As String
 
                     With Rst
@@ -279,6 +286,7 @@ Partial Public Class frm_CME_Contabilizacao
             End If
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            Fechar_Recordset(Rst)
         End Try
     End Sub
     Private Sub txt_Compras_PIS_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Compras_PIS.GotFocus
@@ -307,13 +315,14 @@ Partial Public Class frm_CME_Contabilizacao
     ''' here.
     ''' </summary>
     Private Sub txt_Compras_PIS_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Compras_PIS.Validating
+        Dim Rst As ADODB.Recordset = Nothing
         Try
             If txt_Compras_PIS.Text <> Variaveis.txt_DescCampo Then
                 If IsNumeric(txt_Compras_PIS.Text) Then
                     frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela Contábil Compras PIS."
                     Application.DoEvents()
 
-                    Dim Rst As New ADODB.Recordset
+                    Rst = New ADODB.Recordset
                     Dim Sql As String
 
                     With Rst
@@ -346,6 +355,7 @@ Partial Public Class frm_CME_Contabilizacao
             End If
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            Fechar_Recordset(Rst)
         End Try
     End Sub
     Private Sub txt_Compras_Principal_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Compras_Principal.GotFocus
@@ -374,13 +384,14 @@ Partial Public Class frm_CME_Contabilizacao
     ''' code keeps focus here.
     ''' </summary>
     Private Sub txt_Compras_Principal_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Compras_Principal.Validating
+        Dim Rst As ADODB.Recordset = Nothing
         Try
             If txt_Compras_Principal.Text <> Variaveis.txt_DescCampo Then
                 If IsNumeric(txt_Compras_Principal.Text) Then
                     frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela Contábil Compras."
                     Application.DoEvents()
 
-                    Dim Rst As New ADODB.Recordset
+                    Rst = New ADODB.Recordset
                     Dim Sql As String
 
                     With Rst
@@ -413,6 +424,7 @@ Partial Public Class frm_CME_Contabilizacao
             End If
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            Fechar_Recordset(Rst)
         End Try
     End Sub
     Private Sub txt_Compras_Retidos_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Compras_Retidos.GotFocus
@@ -441,13 +453,14 @@ Partial Public Class frm_CME_Contabilizacao
     ''' keeps focus here.
     ''' </summary>
     Private Sub txt_Compras_Retidos_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Compras_Retidos.Validating
+        Dim Rst As ADODB.Recordset = Nothing
         Try
             If txt_Compras_Retidos.Text <> Variaveis.txt_DescCampo Then
                 If IsNumeric(txt_Compras_Retidos.Text) Then
                     frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela Contábil Compras Retidos."
                     Application.DoEvents()
 
-                    Dim Rst As New ADODB.Recordset
+                    Rst = New ADODB.Recordset
                     Dim Sql As String
 
                     With Rst
@@ -480,6 +493,7 @@ Partial Public Class frm_CME_Contabilizacao
             End If
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            Fechar_Recordset(Rst)
         End Try
     End Sub
     Private Sub txt_Compras_Retidos_COFINS_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Compras_Retidos_COFINS.GotFocus

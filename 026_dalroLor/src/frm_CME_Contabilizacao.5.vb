@@ -13,6 +13,7 @@ Partial Public Class frm_CME_Contabilizacao
     ''' </summary>
     Private Sub txt_Compras_Retidos_COFINS_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Compras_Retidos_COFINS.Validating
 
+        Dim rs As ADODB.Recordset = Nothing
         Try
 
             ' When the text equals txt_DescCampo there is no lookup, and the label and the error
@@ -32,7 +33,7 @@ Partial Public Class frm_CME_Contabilizacao
                 ' other pending window messages at this point.
                 Application.DoEvents()
 
-                Dim rs As New ADODB.Recordset
+                rs = New ADODB.Recordset
                 Dim ST_SQL As String
 
                 With rs
@@ -89,6 +90,7 @@ Partial Public Class frm_CME_Contabilizacao
             ' Any failure, such as a connection or query error, ends up here. Validation is
             ' cancelled so focus stays in the box until the code can be checked.
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            Fechar_Recordset(rs)
             e.Cancel = True
 
         End Try
@@ -136,6 +138,7 @@ Partial Public Class frm_CME_Contabilizacao
     ''' </summary>
     Private Sub txt_Compras_Retidos_CSLL_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Compras_Retidos_CSLL.Validating
 
+        Dim rs As ADODB.Recordset = Nothing
         Try
 
             If txt_Compras_Retidos_CSLL.Text = txt_DescCampo Then
@@ -147,7 +150,7 @@ Partial Public Class frm_CME_Contabilizacao
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela Contábil Vendas Retidos."
                 Application.DoEvents()
 
-                Dim rs As New ADODB.Recordset
+                rs = New ADODB.Recordset
                 Dim ST_SQL As String
 
                 With rs
@@ -183,6 +186,7 @@ Partial Public Class frm_CME_Contabilizacao
         Catch ex As Exception
 
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            Fechar_Recordset(rs)
 
         End Try
 
@@ -224,6 +228,7 @@ Partial Public Class frm_CME_Contabilizacao
     ''' </summary>
     Private Sub txt_Compras_Retidos_INSS_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Compras_Retidos_INSS.Validating
 
+        Dim rs As ADODB.Recordset = Nothing
         Try
 
             If txt_Compras_Retidos_INSS.Text = txt_DescCampo Then
@@ -235,7 +240,7 @@ Partial Public Class frm_CME_Contabilizacao
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela Contábil Vendas Retidos."
                 Application.DoEvents()
 
-                Dim rs As New ADODB.Recordset
+                rs = New ADODB.Recordset
                 Dim ST_SQL As String
 
                 With rs
@@ -271,6 +276,7 @@ Partial Public Class frm_CME_Contabilizacao
         Catch ex As Exception
 
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            Fechar_Recordset(rs)
 
         End Try
 
@@ -309,6 +315,7 @@ Partial Public Class frm_CME_Contabilizacao
     ''' </summary>
     Private Sub txt_Compras_Retidos_IRRF_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Compras_Retidos_IRRF.Validating
 
+        Dim rs As ADODB.Recordset = Nothing
         Try
 
             If txt_Compras_Retidos_IRRF.Text = txt_DescCampo Then
@@ -320,7 +327,7 @@ Partial Public Class frm_CME_Contabilizacao
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela Contábil Vendas Retidos."
                 Application.DoEvents()
 
-                Dim rs As New ADODB.Recordset
+                rs = New ADODB.Recordset
                 Dim ST_SQL As String
 
                 With rs
@@ -356,6 +363,7 @@ Partial Public Class frm_CME_Contabilizacao
         Catch ex As Exception
 
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            Fechar_Recordset(rs)
 
         End Try
 
@@ -394,6 +402,7 @@ Partial Public Class frm_CME_Contabilizacao
     ''' </summary>
     Private Sub txt_Compras_Retidos_ISS_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Compras_Retidos_ISS.Validating
 
+        Dim rs As ADODB.Recordset = Nothing
         Try
 
             If txt_Compras_Retidos_ISS.Text = txt_DescCampo Then
@@ -405,7 +414,7 @@ Partial Public Class frm_CME_Contabilizacao
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela Contábil Vendas Retidos."
                 Application.DoEvents()
 
-                Dim rs As New ADODB.Recordset
+                rs = New ADODB.Recordset
                 Dim ST_SQL As String
 
                 With rs
@@ -441,6 +450,7 @@ Partial Public Class frm_CME_Contabilizacao
         Catch ex As Exception
 
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            Fechar_Recordset(rs)
 
         End Try
 
@@ -479,6 +489,7 @@ Partial Public Class frm_CME_Contabilizacao
     ''' </summary>
     Private Sub txt_Compras_Retidos_PIS_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Compras_Retidos_PIS.Validating
 
+        Dim rs As ADODB.Recordset = Nothing
         Try
 
             If txt_Compras_Retidos_PIS.Text = txt_DescCampo Then
@@ -490,7 +501,7 @@ Partial Public Class frm_CME_Contabilizacao
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela Contábil Vendas Retidos."
                 Application.DoEvents()
 
-                Dim rs As New ADODB.Recordset
+                rs = New ADODB.Recordset
                 Dim ST_SQL As String
 
                 With rs
@@ -526,6 +537,7 @@ Partial Public Class frm_CME_Contabilizacao
         Catch ex As Exception
 
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            Fechar_Recordset(rs)
 
         End Try
 
@@ -562,6 +574,7 @@ Partial Public Class frm_CME_Contabilizacao
     ''' </summary>
     Private Sub txt_Compras_ST_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Compras_ST.Validating
 
+        Dim rs As ADODB.Recordset = Nothing
         Try
 
             If txt_Compras_ST.Text = txt_DescCampo Then
@@ -573,7 +586,7 @@ Partial Public Class frm_CME_Contabilizacao
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela Contábil Compras ST."
                 Application.DoEvents()
 
-                Dim rs As New ADODB.Recordset
+                rs = New ADODB.Recordset
                 Dim ST_SQL As String
 
                 With rs
@@ -609,6 +622,7 @@ Partial Public Class frm_CME_Contabilizacao
         Catch ex As Exception
 
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            Fechar_Recordset(rs)
 
         End Try
 

@@ -495,6 +495,7 @@ Public Class frm_CME_Duplicar
 
     Private Sub txt_Empresa_Validating(sender As Object, e As CancelEventArgs) Handles txt_Empresa.Validating
 
+        Dim TbEmpresa As Recordset = Nothing
         Try
 
             If txt_Empresa.Text = "" Then
@@ -510,7 +511,7 @@ Public Class frm_CME_Duplicar
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Empresa de Origem."
                 Application.DoEvents()
 
-                Dim TbEmpresa As New Recordset
+                TbEmpresa = New Recordset
                 Dim Query As String
                 With TbEmpresa
                     .ActiveConnection = ConexaoBd.CnBanco
@@ -539,6 +540,7 @@ Public Class frm_CME_Duplicar
 
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, Name, Nothing)
+            Fechar_Recordset(TbEmpresa)
         End Try
 
     End Sub
@@ -582,6 +584,7 @@ Public Class frm_CME_Duplicar
 
     Private Sub txt_Empresa_Destino_Validating(sender As Object, e As CancelEventArgs) Handles txt_Empresa_Destino.Validating
 
+        Dim TbEmpresa As Recordset = Nothing
         Try
 
             If txt_Empresa_Destino.Text = "" Then
@@ -597,7 +600,7 @@ Public Class frm_CME_Duplicar
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Empresa de Destino."
                 Application.DoEvents()
 
-                Dim TbEmpresa As New Recordset
+                TbEmpresa = New Recordset
                 Dim Query As String
                 With TbEmpresa
                     .ActiveConnection = ConexaoBd.CnBanco
@@ -626,6 +629,7 @@ Public Class frm_CME_Duplicar
 
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, Name, Nothing)
+            Fechar_Recordset(TbEmpresa)
         End Try
 
     End Sub
