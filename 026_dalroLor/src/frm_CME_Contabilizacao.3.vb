@@ -477,7 +477,7 @@ Partial Public Class frm_CME_Contabilizacao
                             e.Cancel = True
                         Else
                             ' A null DS_FILIAL makes CStr throw. The catch below reports it, the label
-                            ' keeps its old text, and validation is not cancelled.
+                            ' keeps its old text, and validation is cancelled.
                             lbl_Filial.Text = CStr(.Fields("DS_FILIAL").Value)
                             Call Provider_Erro(frm_Principal.ErrorProvider, txt_Filial, "", ErrorIconAlignment.MiddleLeft)
                         End If
@@ -497,6 +497,7 @@ Partial Public Class frm_CME_Contabilizacao
             End If
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
+            e.Cancel = True
         End Try
     End Sub
 

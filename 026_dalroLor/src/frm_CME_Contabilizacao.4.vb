@@ -69,10 +69,11 @@ Partial Public Class frm_CME_Contabilizacao
                 End If
             End If
         Catch ex As Exception
-            ' Any failure from the connection, query or field read lands here. e.Cancel is left as
-            ' it was, so an error raised before the row check does not hold focus in the box.
+            ' Any failure from the connection, query or field read lands here. Validation is
+            ' cancelled so focus stays in the box until the code can be checked.
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Fechar_Recordset(Rst)
+            e.Cancel = True
         End Try
     End Sub
     Private Sub txt_Compras_Funrural_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Compras_Funrural.GotFocus
@@ -149,6 +150,7 @@ Partial Public Class frm_CME_Contabilizacao
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Fechar_Recordset(Rst)
+            e.Cancel = True
         End Try
     End Sub
     Private Sub txt_Compras_ICMS_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Compras_ICMS.GotFocus
@@ -218,6 +220,7 @@ Partial Public Class frm_CME_Contabilizacao
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Fechar_Recordset(Rst)
+            e.Cancel = True
         End Try
     End Sub
     Private Sub txt_Compras_IPI_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Compras_IPI.GotFocus
@@ -287,6 +290,7 @@ Partial Public Class frm_CME_Contabilizacao
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Fechar_Recordset(Rst)
+            e.Cancel = True
         End Try
     End Sub
     Private Sub txt_Compras_PIS_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Compras_PIS.GotFocus
@@ -356,6 +360,7 @@ Partial Public Class frm_CME_Contabilizacao
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Fechar_Recordset(Rst)
+            e.Cancel = True
         End Try
     End Sub
     Private Sub txt_Compras_Principal_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Compras_Principal.GotFocus
@@ -425,6 +430,7 @@ Partial Public Class frm_CME_Contabilizacao
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Fechar_Recordset(Rst)
+            e.Cancel = True
         End Try
     End Sub
     Private Sub txt_Compras_Retidos_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Compras_Retidos.GotFocus
@@ -494,6 +500,7 @@ Partial Public Class frm_CME_Contabilizacao
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Fechar_Recordset(Rst)
+            e.Cancel = True
         End Try
     End Sub
     Private Sub txt_Compras_Retidos_COFINS_GotFocus(sender As Object, e As System.EventArgs) Handles txt_Compras_Retidos_COFINS.GotFocus

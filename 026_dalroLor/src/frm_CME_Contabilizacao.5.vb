@@ -187,6 +187,7 @@ Partial Public Class frm_CME_Contabilizacao
 
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Fechar_Recordset(rs)
+            e.Cancel = True
 
         End Try
 
@@ -277,6 +278,7 @@ Partial Public Class frm_CME_Contabilizacao
 
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Fechar_Recordset(rs)
+            e.Cancel = True
 
         End Try
 
@@ -364,6 +366,7 @@ Partial Public Class frm_CME_Contabilizacao
 
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Fechar_Recordset(rs)
+            e.Cancel = True
 
         End Try
 
@@ -451,6 +454,7 @@ Partial Public Class frm_CME_Contabilizacao
 
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Fechar_Recordset(rs)
+            e.Cancel = True
 
         End Try
 
@@ -538,6 +542,7 @@ Partial Public Class frm_CME_Contabilizacao
 
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Fechar_Recordset(rs)
+            e.Cancel = True
 
         End Try
 
@@ -623,6 +628,7 @@ Partial Public Class frm_CME_Contabilizacao
 
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Fechar_Recordset(rs)
+            e.Cancel = True
 
         End Try
 

@@ -66,10 +66,10 @@ Partial Public Class frm_CME_Contabilizacao
                 Provider_Erro(frm_Principal.ErrorProvider, txt_Vendas_COFINS, "", ErrorIconAlignment.MiddleLeft)
             End If
         Catch ex As Exception
-            ' e.Cancel keeps whatever value it had when the exception was raised, so a failure
-            ' before the lookup result lets focus move on.
+            ' Validation is cancelled so focus stays in the box until the code can be checked.
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Fechar_Recordset(Rec)
+            e.Cancel = True
         End Try
     End Sub
 
@@ -129,6 +129,7 @@ Partial Public Class frm_CME_Contabilizacao
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Fechar_Recordset(Rec)
+            e.Cancel = True
         End Try
     End Sub
 
@@ -185,6 +186,7 @@ Partial Public Class frm_CME_Contabilizacao
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Fechar_Recordset(Rec)
+            e.Cancel = True
         End Try
     End Sub
 
@@ -238,6 +240,7 @@ Partial Public Class frm_CME_Contabilizacao
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Fechar_Recordset(Rec)
+            e.Cancel = True
         End Try
     End Sub
 
@@ -291,6 +294,7 @@ Partial Public Class frm_CME_Contabilizacao
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Fechar_Recordset(Rec)
+            e.Cancel = True
         End Try
     End Sub
 
@@ -345,6 +349,7 @@ Partial Public Class frm_CME_Contabilizacao
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Fechar_Recordset(Rec)
+            e.Cancel = True
         End Try
     End Sub
 
@@ -398,6 +403,7 @@ Partial Public Class frm_CME_Contabilizacao
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Fechar_Recordset(Rec)
+            e.Cancel = True
         End Try
     End Sub
 

@@ -541,6 +541,7 @@ Public Class frm_CME_Duplicar
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, Name, Nothing)
             Fechar_Recordset(TbEmpresa)
+            e.Cancel = True
         End Try
 
     End Sub
@@ -630,6 +631,7 @@ Public Class frm_CME_Duplicar
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, Name, Nothing)
             Fechar_Recordset(TbEmpresa)
+            e.Cancel = True
         End Try
 
     End Sub
