@@ -27,7 +27,7 @@ Partial Public Class frm_CME_Contabilizacao
             ' clearing the field is always accepted.
             If IsNumeric(txt_Compras_Retidos_COFINS.Text) = True Then
 
-                frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela Contábil Vendas Retidos."
+                frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela Contábil Compras Retidos."
                 ' The status text is set before the query runs, and DoEvents lets it paint first,
                 ' because the query blocks the UI thread until it returns. DoEvents also runs any
                 ' other pending window messages at this point.
@@ -147,7 +147,7 @@ Partial Public Class frm_CME_Contabilizacao
 
             If IsNumeric(txt_Compras_Retidos_CSLL.Text) = True Then
 
-                frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela Contábil Vendas Retidos."
+                frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela Contábil Compras Retidos."
                 Application.DoEvents()
 
                 rs = New ADODB.Recordset
@@ -238,7 +238,7 @@ Partial Public Class frm_CME_Contabilizacao
 
             If IsNumeric(txt_Compras_Retidos_INSS.Text) = True Then
 
-                frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela Contábil Vendas Retidos."
+                frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela Contábil Compras Retidos."
                 Application.DoEvents()
 
                 rs = New ADODB.Recordset
@@ -326,7 +326,7 @@ Partial Public Class frm_CME_Contabilizacao
 
             If IsNumeric(txt_Compras_Retidos_IRRF.Text) = True Then
 
-                frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela Contábil Vendas Retidos."
+                frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela Contábil Compras Retidos."
                 Application.DoEvents()
 
                 rs = New ADODB.Recordset
@@ -414,7 +414,7 @@ Partial Public Class frm_CME_Contabilizacao
 
             If IsNumeric(txt_Compras_Retidos_ISS.Text) = True Then
 
-                frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela Contábil Vendas Retidos."
+                frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela Contábil Compras Retidos."
                 Application.DoEvents()
 
                 rs = New ADODB.Recordset
@@ -502,7 +502,7 @@ Partial Public Class frm_CME_Contabilizacao
 
             If IsNumeric(txt_Compras_Retidos_PIS.Text) = True Then
 
-                frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela Contábil Vendas Retidos."
+                frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela Contábil Compras Retidos."
                 Application.DoEvents()
 
                 rs = New ADODB.Recordset
