@@ -10,6 +10,7 @@ Partial Public Class frm_CME_Contabilizacao
     ''' each of them.
     ''' </summary>
     Private Sub txt_Vendas_Retidos_Validating(sender As Object, e As CancelEventArgs) Handles txt_Vendas_Retidos.Validating
+        Dim Rst As Recordset = Nothing
         Try
 
             ' When the text equals txt_DescCampo, the label, error icon and e.Cancel are all left
@@ -27,7 +28,7 @@ Partial Public Class frm_CME_Contabilizacao
                 ' handler.
                 Application.DoEvents()
 
-                Dim Rst As New Recordset
+                Rst = New Recordset
                 With Rst
                     .ActiveConnection = CnBanco
                     ' A client-side cursor is needed for the RecordCount test below. With a
@@ -70,9 +71,11 @@ Partial Public Class frm_CME_Contabilizacao
                 Provider_Erro(frm_Principal.ErrorProvider, txt_Vendas_Retidos, "", ErrorIconAlignment.MiddleLeft)
             End If
         Catch ex As Exception
-            ' Any exception, including a failed query, is reported here without setting e.Cancel.
-            ' Focus then moves on and the label keeps whatever it held when the failure happened.
+            ' Any exception, including a failed query, is reported here. Validation is cancelled so
+            ' focus stays in the box until the code can be checked.
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            Fechar_Recordset(Rst)
+            e.Cancel = True
         End Try
     End Sub
     ''' <summary>
@@ -108,6 +111,7 @@ Partial Public Class frm_CME_Contabilizacao
     ''' Same steps as txt_Vendas_Retidos_Validating, applied to the COFINS field and label.
     ''' </summary>
     Private Sub txt_Vendas_Retido_COFINS_Validating(sender As Object, e As CancelEventArgs) Handles txt_Vendas_Retido_COFINS.Validating
+        Dim Rst As Recordset = Nothing
         Try
 
             If txt_Vendas_Retido_COFINS.Text = txt_DescCampo Then
@@ -118,7 +122,7 @@ Partial Public Class frm_CME_Contabilizacao
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela Contábil Vendas Retidos."
                 Application.DoEvents()
 
-                Dim Rst As New Recordset
+                Rst = New Recordset
                 With Rst
                     .ActiveConnection = CnBanco
                     .CursorLocation = CursorLocationEnum.adUseClient
@@ -149,6 +153,8 @@ Partial Public Class frm_CME_Contabilizacao
             End If
         Catch ex As Exception
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            Fechar_Recordset(Rst)
+            e.Cancel = True
         End Try
     End Sub
 
@@ -177,6 +183,7 @@ Partial Public Class frm_CME_Contabilizacao
     ''' Same steps as txt_Vendas_Retidos_Validating, applied to the CSLL field and label.
     ''' </summary>
     Private Sub txt_Vendas_Retido_CSLL_Validating(sender As Object, e As CancelEventArgs) Handles txt_Vendas_Retido_CSLL.Validating
+        Dim Rst As Recordset = Nothing
         Try
 
             If txt_Vendas_Retido_CSLL.Text = txt_DescCampo Then
@@ -187,7 +194,7 @@ Partial Public Class frm_CME_Contabilizacao
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela Contábil Vendas Retidos."
                 Application.DoEvents()
 
-                Dim Rst As New Recordset
+                Rst = New Recordset
                 With Rst
                     .ActiveConnection = CnBanco
                     .CursorLocation = CursorLocationEnum.adUseClient
@@ -218,6 +225,8 @@ Partial Public Class frm_CME_Contabilizacao
             End If
         Catch ex As Exception
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            Fechar_Recordset(Rst)
+            e.Cancel = True
         End Try
     End Sub
 
@@ -246,6 +255,7 @@ Partial Public Class frm_CME_Contabilizacao
     ''' Same steps as txt_Vendas_Retidos_Validating, applied to the INSS field and label.
     ''' </summary>
     Private Sub txt_Vendas_Retido_INSS_Validating(sender As Object, e As CancelEventArgs) Handles txt_Vendas_Retido_INSS.Validating
+        Dim Rst As Recordset = Nothing
         Try
 
             If txt_Vendas_Retido_INSS.Text = txt_DescCampo Then
@@ -256,7 +266,7 @@ Partial Public Class frm_CME_Contabilizacao
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela Contábil Vendas Retidos."
                 Application.DoEvents()
 
-                Dim Rst As New Recordset
+                Rst = New Recordset
                 With Rst
                     .ActiveConnection = CnBanco
                     .CursorLocation = CursorLocationEnum.adUseClient
@@ -287,6 +297,8 @@ Partial Public Class frm_CME_Contabilizacao
             End If
         Catch ex As Exception
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            Fechar_Recordset(Rst)
+            e.Cancel = True
         End Try
     End Sub
     Private Sub txt_Vendas_Retido_IRRF_GotFocus(sender As Object, e As EventArgs) Handles txt_Vendas_Retido_IRRF.GotFocus
@@ -314,6 +326,7 @@ Partial Public Class frm_CME_Contabilizacao
     ''' Same steps as txt_Vendas_Retidos_Validating, applied to the IRRF field and label.
     ''' </summary>
     Private Sub txt_Vendas_Retido_IRRF_Validating(sender As Object, e As CancelEventArgs) Handles txt_Vendas_Retido_IRRF.Validating
+        Dim Rst As Recordset = Nothing
         Try
 
             If txt_Vendas_Retido_IRRF.Text = txt_DescCampo Then
@@ -324,7 +337,7 @@ Partial Public Class frm_CME_Contabilizacao
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela Contábil Vendas Retidos."
                 Application.DoEvents()
 
-                Dim Rst As New Recordset
+                Rst = New Recordset
                 With Rst
                     .ActiveConnection = CnBanco
                     .CursorLocation = CursorLocationEnum.adUseClient
@@ -355,6 +368,8 @@ Partial Public Class frm_CME_Contabilizacao
             End If
         Catch ex As Exception
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            Fechar_Recordset(Rst)
+            e.Cancel = True
         End Try
     End Sub
 
@@ -383,6 +398,7 @@ Partial Public Class frm_CME_Contabilizacao
     ''' Same steps as txt_Vendas_Retidos_Validating, applied to the ISS field and label.
     ''' </summary>
     Private Sub txt_Vendas_Retido_ISS_Validating(sender As Object, e As CancelEventArgs) Handles txt_Vendas_Retido_ISS.Validating
+        Dim Rst As Recordset = Nothing
         Try
 
             If txt_Vendas_Retido_ISS.Text = txt_DescCampo Then
@@ -393,7 +409,7 @@ Partial Public Class frm_CME_Contabilizacao
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela Contábil Vendas Retidos."
                 Application.DoEvents()
 
-                Dim Rst As New Recordset
+                Rst = New Recordset
                 With Rst
                     .ActiveConnection = CnBanco
                     .CursorLocation = CursorLocationEnum.adUseClient
@@ -424,6 +440,8 @@ Partial Public Class frm_CME_Contabilizacao
             End If
         Catch ex As Exception
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            Fechar_Recordset(Rst)
+            e.Cancel = True
         End Try
     End Sub
 
@@ -452,6 +470,7 @@ Partial Public Class frm_CME_Contabilizacao
     ''' Same steps as txt_Vendas_Retidos_Validating, applied to the PIS field and label.
     ''' </summary>
     Private Sub txt_Vendas_Retido_PIS_Validating(sender As Object, e As CancelEventArgs) Handles txt_Vendas_Retido_PIS.Validating
+        Dim Rst As Recordset = Nothing
         Try
 
             If txt_Vendas_Retido_PIS.Text = txt_DescCampo Then
@@ -462,7 +481,7 @@ Partial Public Class frm_CME_Contabilizacao
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela Contábil Vendas Retidos."
                 Application.DoEvents()
 
-                Dim Rst As New Recordset
+                Rst = New Recordset
                 With Rst
                     .ActiveConnection = CnBanco
                     .CursorLocation = CursorLocationEnum.adUseClient
@@ -493,6 +512,8 @@ Partial Public Class frm_CME_Contabilizacao
             End If
         Catch ex As Exception
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            Fechar_Recordset(Rst)
+            e.Cancel = True
         End Try
     End Sub
 
