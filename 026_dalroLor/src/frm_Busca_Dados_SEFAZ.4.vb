@@ -64,7 +64,7 @@ Partial Public Class frm_Busca_Dados_SEFAZ
         If Trim(entidade.Cd_Cidade) <> "" Then frm_Transportador.txt_Cidade.Text = entidade.Cd_Cidade
         If Trim(entidade.Ds_Cidade) <> "" Then frm_Transportador.lbl_Cidade.Text = entidade.Ds_Cidade
         ' This must follow the city-name line, because it appends "/UF" to the label text.
-        If Trim(entidade.Ds_UF) <> "" Then frm_Transportador.lbl_Cidade.Text &= "/" & entidade.Ds_UF
+        If Trim(entidade.Ds_Cidade) <> "" AndAlso Trim(entidade.Ds_UF) <> "" Then frm_Transportador.lbl_Cidade.Text &= "/" & entidade.Ds_UF
         If Trim(entidade.Cd_Atividade_Federal) <> "" Then frm_Transportador.txt_Atividade.Text = entidade.Cd_Atividade_Federal
         If Trim(entidade.Ds_Atividade_Federal) <> "" Then frm_Transportador.lbl_Atividade.Text = entidade.Ds_Atividade_Federal
         If Trim(entidade.Ds_IE) <> "" Then frm_Transportador.txt_IE.Text = Trim(System.Text.RegularExpressions.Regex.Replace(entidade.Ds_IE, " +", " "))
