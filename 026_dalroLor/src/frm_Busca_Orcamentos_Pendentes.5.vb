@@ -297,6 +297,7 @@ Partial Public Class frm_Busca_Orcamentos_Pendentes
                             Application.DoEvents()
                             ' The vendor is looked up by this row's CD_ITEM.
                             Codigo_Vendedor = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "CD_VENDEDOR", "TBL_ORCAMENTOS_ITENS", "CD_ORCAMENTO = " & dgv_Pesquisa.CurrentRow.Cells.Item("CD_ORCAMENTO").Value & " AND CD_ITEM = " & Rst.Fields.Item("CD_ITEM").Value, "", "")
+                            If IsNumeric(Codigo_Vendedor) = False Then Codigo_Vendedor = "NULL"
 
                             frm_Principal.st_Status.Text = "Aguarde... Buscando Valores da Ficha Técnica."
                             Application.DoEvents()
