@@ -237,10 +237,16 @@ Partial Public Class frm_Busca_Ordem_Servico_Pendentes
                 _Filtro_Geral = _Filtro_Geral & " AND " & _Filtro_Situacoes_Permitidas
             End If
 
+            If Codigo_Usuario_Vendedor > 0 Then
+                ' The text from Verifica_Vendedores_Entidade is appended with no connector, so it
+                ' has to carry its own leading operator. CD_ENTIDADE is renamed because the order
+                ' view exposes the client as CD_CLIENTE.
+                _Filtro_Geral &= Replace(Verifica_Vendedores_Entidade(), "CD_ENTIDADE", "CD_CLIENTE")
+            End If
+
             ' Returns without rebinding when the filter equals the last search and the row count
             ' already matches the grid, for example
-            ' when a periodic refresh finds 12 orders and the grid shows 12. The vendor
-            ' restriction added below is not part of this count. The count is also taken on
+            ' when a periodic refresh finds 12 orders and the grid shows 12. The count is taken on
             ' TBL_ORDEM_SERVICO, while the rows come from SEL_ORDEM_SERVICO.
             If _Filtro_Geral = _Filtro_Ultima_Pesquisa AndAlso Busca_Count("TBL_ORDEM_SERVICO", _Filtro_Geral) = dgv_Pesquisa.RowCount Then
                 frm_Principal.st_Status.Text = "Pronto."
@@ -248,13 +254,6 @@ Partial Public Class frm_Busca_Ordem_Servico_Pendentes
             End If
 
             _Filtro_Ultima_Pesquisa = _Filtro_Geral
-
-            If Codigo_Usuario_Vendedor > 0 Then
-                ' The text from Verifica_Vendedores_Entidade is appended with no connector, so it
-                ' has to carry its own leading operator. CD_ENTIDADE is renamed because the order
-                ' view exposes the client as CD_CLIENTE.
-                _Filtro_Geral &= Replace(Verifica_Vendedores_Entidade(), "CD_ENTIDADE", "CD_CLIENTE")
-            End If
 
             If Trim(_Filtro_Geral) = "" Then
                 _Filtro_Geral = "CD_ORDEM > 0"
