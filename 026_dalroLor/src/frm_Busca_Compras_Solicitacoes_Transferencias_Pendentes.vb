@@ -102,6 +102,7 @@ Public Class frm_Busca_Compras_Solicitacoes_Transferencias_Pendentes
         Try
 
             If dgv_Pesquisa.RowCount <= 0 Then Exit Sub
+            If dgv_Pesquisa.CurrentRow Is Nothing Then Exit Sub
 
             'CHAMA FORM DE ORIGEM
             If frm_Chamou = "" Then frm_Chamou = frm_Nome
