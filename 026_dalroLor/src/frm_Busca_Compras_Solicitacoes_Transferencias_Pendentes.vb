@@ -42,7 +42,7 @@ Public Class frm_Busca_Compras_Solicitacoes_Transferencias_Pendentes
                 Case Else
                     ' Skips the reload when the pending count equals the rows shown. A change that
                     ' keeps the count the same is therefore not picked up here.
-                    If Busca_Count("TBL_COMPRAS_SOLICITACAO", "(CD_SOLICITACAO > 0) AND (CD_STATUS = 3) AND (CD_FILIAL_ORIGEM = " & Codigo_Filial & ") AND (CD_EMPRESA = " & Codigo_Empresa & ")") = dgv_Pesquisa.RowCount Then Exit Sub
+                    If Busca_Count("TBL_COMPRAS_SOLICITACAO", "(CD_SOLICITACAO > 0) AND (CD_STATUS = 3) AND (CD_FILIAL_ORIGEM = " & Codigo_Filial & ") AND (CD_EMPRESA = " & Codigo_Empresa & ")" & ValidarConfiguracaoUsuarioComprasVisualizacaoLancamentosOutrosUsuarios()) = dgv_Pesquisa.RowCount Then Exit Sub
             End Select
 
             Dim Condicao_Pesquisa As String = ""
