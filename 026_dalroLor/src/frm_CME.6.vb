@@ -835,7 +835,7 @@ Partial Public Class frm_CME
         Catch ex As Exception
             ' Discards the buffered field changes so the recordset is not left in the middle of an
             ' edit for the next save. A code generated at the start stays in txt_Codigo.
-            If TbCME.State = 1 AndAlso Not TbCME.BOF AndAlso Not TbCME.EOF Then TbCME.CancelUpdate()
+            If TbCME.State = 1 AndAlso Not TbCME.BOF AndAlso Not TbCME.EOF AndAlso TbCME.EditMode <> ADODB.EditModeEnum.adEditNone Then TbCME.CancelUpdate()
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
 
