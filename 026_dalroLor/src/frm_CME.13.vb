@@ -15,6 +15,7 @@ Partial Public Class frm_CME
     ''' label.
     ''' </summary>
     Private Sub txt_SitTributaria_IPI_Saida_Validating(sender As Object, e As CancelEventArgs) Handles txt_SitTributaria_IPI_Saida.Validating
+        Dim Rst As New Recordset
         Try
 
             ' An empty field only shows the error. Without e.Cancel, focus can leave, and the
@@ -32,7 +33,7 @@ Partial Public Class frm_CME
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Situação Tributária IPI Saída."
                 ' DoEvents lets the status text paint before the query blocks the UI thread.
                 System.Windows.Forms.Application.DoEvents()
-                Dim Rst As New Recordset, Sql As String
+                Dim Sql As String
                 With Rst
                     .ActiveConnection = CnBanco
                     ' A client-side cursor (3) is needed for RecordCount to hold the real row
@@ -62,6 +63,7 @@ Partial Public Class frm_CME
                 Provider_Erro(frm_Principal.ErrorProvider, txt_SitTributaria_IPI_Saida, "Código da Situação Tributária IPI é Obrigatório.", ErrorIconAlignment.MiddleLeft)
             End If
         Catch ex As Exception
+            Fechar_Recordset(Rst)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -113,6 +115,7 @@ Partial Public Class frm_CME
     ''' Validates the PIS/COFINS exit code against the shared PIS/COFINS situation table.
     ''' </summary>
     Private Sub txt_SitTributaria_PIS_COFINS_Saida_Validating(sender As Object, e As CancelEventArgs) Handles txt_SitTributaria_PIS_Saida.Validating
+        Dim Rst As New Recordset
         Try
 
             If txt_SitTributaria_PIS_Saida.Text = "" Then
@@ -126,7 +129,7 @@ Partial Public Class frm_CME
 
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Situação Tributária PIS/COFINS Saída."
                 System.Windows.Forms.Application.DoEvents()
-                Dim Rst As New Recordset, Sql As String
+                Dim Sql As String
 
                 With Rst
                     .ActiveConnection = CnBanco
@@ -149,6 +152,7 @@ Partial Public Class frm_CME
                 Provider_Erro(frm_Principal.ErrorProvider, txt_SitTributaria_PIS_Saida, "Código da Situação Tributária PIS/COFINS é Obrigatório.", ErrorIconAlignment.MiddleLeft)
             End If
         Catch ex As Exception
+            Fechar_Recordset(Rst)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -197,6 +201,7 @@ Partial Public Class frm_CME
     ''' The entry code is checked against the same PIS/COFINS table as the exit code.
     ''' </summary>
     Private Sub txt_SitTributaria_PIS_COFINS_Entrada_Validating(sender As Object, e As CancelEventArgs) Handles txt_SitTributaria_PIS_Entrada.Validating
+        Dim Rst As New Recordset
         Try
 
             If txt_SitTributaria_PIS_Entrada.Text = "" Then
@@ -210,7 +215,7 @@ Partial Public Class frm_CME
 
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Situação Tributária PIS Entrada."
                 System.Windows.Forms.Application.DoEvents()
-                Dim Rst As New Recordset, Sql As String
+                Dim Sql As String
 
                 With Rst
                     .ActiveConnection = CnBanco
@@ -233,6 +238,7 @@ Partial Public Class frm_CME
                 Provider_Erro(frm_Principal.ErrorProvider, txt_SitTributaria_PIS_Entrada, "Código da Situação Tributária PIS/COFINS é Obrigatório.", ErrorIconAlignment.MiddleLeft)
             End If
         Catch ex As Exception
+            Fechar_Recordset(Rst)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -366,6 +372,7 @@ Partial Public Class frm_CME
     ''' Validates the document type against SEL_TIPO_DOCUMENTOS, limited to the current company.
     ''' </summary>
     Private Sub txt_TipoDoc_Validating(sender As Object, e As CancelEventArgs) Handles txt_TipoDoc.Validating
+        Dim Rst As New Recordset
         Try
             ' Unlike the tax situation fields, an empty document type also clears its description
             ' label.
@@ -380,7 +387,7 @@ Partial Public Class frm_CME
             If IsNumeric(txt_TipoDoc.Text) Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tipo de Documento."
                 System.Windows.Forms.Application.DoEvents()
-                Dim Rst As New Recordset, Sql As String
+                Dim Sql As String
                 With Rst
                     .ActiveConnection = CnBanco
                     .CursorLocation = 3
@@ -404,6 +411,7 @@ Partial Public Class frm_CME
                 Provider_Erro(frm_Principal.ErrorProvider, txt_TipoDoc, "Código do Tipo de Documento é Obrigatório.", ErrorIconAlignment.MiddleLeft)
             End If
         Catch ex As Exception
+            Fechar_Recordset(Rst)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
