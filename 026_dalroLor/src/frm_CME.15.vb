@@ -334,6 +334,7 @@ Partial Public Class frm_CME
     End Sub
 
     Private Sub txt_SitTributaria_ISS_Validating(sender As Object, e As CancelEventArgs) Handles txt_SitTributaria_ISS.Validating
+        Dim rsDados As New Recordset
         Try
             ' An empty or blank code is accepted. The description is cleared and no lookup or
             ' error mark is made.
@@ -370,7 +371,6 @@ Partial Public Class frm_CME
             If IsNumeric(Me.txt_SitTributaria_ISS.Text) = True Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Situação Tributária ISS."
                 Application.DoEvents()
-                Dim rsDados As New Recordset
                 Dim SQL As String
                 With rsDados
                     .ActiveConnection = CnBanco
@@ -399,6 +399,7 @@ Partial Public Class frm_CME
                 Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_SitTributaria_ISS, "", ErrorIconAlignment.MiddleLeft)
             End If
         Catch ex As Exception
+            Fechar_Recordset(rsDados)
             Call Procedures.Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " + MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
