@@ -7,6 +7,7 @@ Partial Public Class frm_CME
 
 
     Private Sub txt_CFOP_Devolucao_Validating(sender As Object, e As CancelEventArgs) Handles txt_CME_Devolucao.Validating
+        Dim Rst_CFOP As New ADODB.Recordset
         Try
             ' Leaves before any lookup when the box holds txt_DescCampo, keeping the label and
             ' error icon as they were.
@@ -16,7 +17,6 @@ Partial Public Class frm_CME
             If IsNumeric(txt_CME_Devolucao.Text) Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Natureza Devolução."
                 Application.DoEvents()
-                Dim Rst_CFOP As New ADODB.Recordset
                 Dim Sql As String
                 With Rst_CFOP
                     .ActiveConnection = CnBanco
@@ -44,6 +44,7 @@ Partial Public Class frm_CME
             End If
 
         Catch Ex As Exception
+            Fechar_Recordset(Rst_CFOP)
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -154,6 +155,7 @@ Partial Public Class frm_CME
     End Sub
 
     Private Sub Recalcula_Estoque_Notas_Emitidas_Saidas(X_Atual As Boolean)
+        Dim Rst_Notas As New ADODB.Recordset
         Try
             If MsgBox("Confirma Recalcular Movimentação?", vbQuestion + vbYesNo, My.Application.Info.Title) = vbNo Then Exit Sub
 
@@ -171,7 +173,6 @@ Partial Public Class frm_CME
 
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Notas Emitidas - Saídas."
             Application.DoEvents()
-            Dim Rst_Notas As New ADODB.Recordset
             Dim Sql As String
             Dim Str_Filtro As String
 
@@ -223,6 +224,7 @@ Partial Public Class frm_CME
                    "EXECUTE O SERVIDOR DE APLICAÇÃO PARA PROCESSAMENTO DO ESTOQUE.", vbInformation, My.Application.Info.Title)
 
         Catch Ex As Exception
+            Fechar_Recordset(Rst_Notas)
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -233,10 +235,10 @@ Partial Public Class frm_CME
     ''' form-level counters.
     ''' </summary>
     Private Sub Recalcula_Estoque_Notas_Emitidas_Entradas(X_Atual As Boolean)
+        Dim Rst_Notas As New ADODB.Recordset
         Try
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Notas Emitidas - Entradas."
             Application.DoEvents()
-            Dim Rst_Notas As New ADODB.Recordset
             Dim Sql As String
             Dim Str_Filtro As String
 
@@ -277,6 +279,7 @@ Partial Public Class frm_CME
             Rst_Notas.Close()
             Rst_Notas = Nothing
         Catch Ex As Exception
+            Fechar_Recordset(Rst_Notas)
             Throw
         End Try
     End Sub
@@ -341,13 +344,13 @@ Partial Public Class frm_CME
     End Sub
 
     Private Sub txt_Operacao_ST_Validating(sender As Object, e As CancelEventArgs) Handles txt_Operacao_ST.Validating
+        Dim Rst_Operacao As New ADODB.Recordset
         Try
             ' Same skip on txt_DescCampo as the return-code check.
             If txt_Operacao_ST.Text = txt_DescCampo Then Exit Sub
             If IsNumeric(txt_Operacao_ST.Text) Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Operação ST."
                 Application.DoEvents()
-                Dim Rst_Operacao As New ADODB.Recordset
                 Dim Sql As String = ""
                 With Rst_Operacao
                     .ActiveConnection = CnBanco
@@ -374,6 +377,7 @@ Partial Public Class frm_CME
             End If
 
         Catch Ex As Exception
+            Fechar_Recordset(Rst_Operacao)
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
