@@ -4,6 +4,7 @@ Partial Public Class frm_CME
     Inherits System.Windows.Forms.Form
 
     Private Sub txt_SitTributaria_COFINS_Entrada_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_SitTributaria_COFINS_Entrada.Validating
+        Dim Rst As New ADODB.Recordset
         Try
             If txt_SitTributaria_COFINS_Entrada.Text = "" Then
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_SitTributaria_COFINS_Entrada, "Código da Situação Tributária COFINS é Obrigatório.", ErrorIconAlignment.MiddleLeft)
@@ -20,7 +21,6 @@ Partial Public Class frm_CME
                 Application.DoEvents()
 
                 Dim wSql As String
-                Dim Rst As New ADODB.Recordset
                 With Rst
                     .ActiveConnection = CnBanco
                     .CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -52,6 +52,7 @@ Partial Public Class frm_CME
             End If
 
         Catch ex As System.Exception
+            Fechar_Recordset(Rst)
             Call Trata_Erros(ex.Message & vbNewLine &
                              "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
@@ -92,6 +93,7 @@ Partial Public Class frm_CME
     End Sub
 
     Private Sub txt_SitTributaria_COFINS_Saida_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_SitTributaria_COFINS_Saida.Validating
+        Dim Rst As New ADODB.Recordset
         Try
             If txt_SitTributaria_COFINS_Saida.Text = "" Then
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_SitTributaria_COFINS_Saida, "Código da Situação Tributária COFINS é Obrigatório.", ErrorIconAlignment.MiddleLeft)
@@ -108,7 +110,6 @@ Partial Public Class frm_CME
                 Application.DoEvents()
 
                 Dim wSql As String
-                Dim Rst As New ADODB.Recordset
                 With Rst
                     .ActiveConnection = CnBanco
                     .CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -140,6 +141,7 @@ Partial Public Class frm_CME
             End If
 
         Catch ex As System.Exception
+            Fechar_Recordset(Rst)
             Call Trata_Erros(ex.Message & vbNewLine &
                              "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
@@ -372,6 +374,7 @@ Partial Public Class frm_CME
     End Sub
 
     Private Sub buscaBeneficioFiscalPresumido()
+        Dim Rst As New ADODB.Recordset
         Try
             If txtCodigoBeneficioPresumido.Text = "" Then
                 Exit Sub
@@ -380,7 +383,6 @@ Partial Public Class frm_CME
             If IsNumeric(txtCodigoBeneficioPresumido.Text) Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Operação."
                 Application.DoEvents()
-                Dim Rst As New ADODB.Recordset
                 Dim wSql As String = ""
 
                 With Rst
@@ -415,6 +417,7 @@ Partial Public Class frm_CME
             End If
 
         Catch ex As System.Exception
+            Fechar_Recordset(Rst)
             Call Trata_Erros(ex.Message & vbNewLine &
                              "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
