@@ -129,6 +129,7 @@ Partial Public Class frm_Clientes_Simplificado
                     .Close()
                 End With
                 Rst = Nothing
+                frm_Principal.st_Status.Text = "Pronto."
             Else
                 lbl_Vendedor.Text = ""
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_Vendedor, "", ErrorIconAlignment.MiddleLeft)
