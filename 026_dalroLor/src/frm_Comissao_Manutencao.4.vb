@@ -44,14 +44,14 @@ Partial Public Class frm_Comissao_Manutencao
                                 'Verifica de é Serviço ou Material
                                 If ValidaServico(dgv_Pesquisa.Rows(x).Cells("CD_MATERIAL").Value, dgv_Pesquisa.Rows(x).Cells("CD_ID_ORIGEM").Value) = True Then
 
-                                    ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO_SERVICOS SET VL_COMISSAO =  ( " & Replace(Format(CDbl(dgv_Pesquisa.Rows(x).Cells("VL_COMISSAO").Value), "Standard"), ",", ".") & ") WHERE CD_ID = " & dgv_Pesquisa.Rows(x).Cells("CD_ID_ORIGEM").Value,, -1)
+                                    ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO_SERVICOS SET VL_COMISSAO =  ( " & Replace(Format(CDbl(dgv_Pesquisa.Rows(x).Cells("VL_COMISSAO").Value), "0.00"), ",", ".") & ") WHERE CD_ID = " & dgv_Pesquisa.Rows(x).Cells("CD_ID_ORIGEM").Value,, -1)
                                     'Atualiza Percentual DO VALOR DA VENDA
 
                                     ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO_SERVICOS SET PR_COMISSAO = (VL_COMISSAO / (VL_TOTAL + VL_ISS))*100 WHERE CD_ID = " & dgv_Pesquisa.Rows(x).Cells("CD_ID_ORIGEM").Value,, -1)
 
                                 Else
 
-                                    ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO_ITENS SET VL_COMISSAO =  ( " & Replace(Format(CDbl(dgv_Pesquisa.Rows(x).Cells("VL_COMISSAO").Value), "Standard"), ",", ".") & ") WHERE CD_ID = " & dgv_Pesquisa.Rows(x).Cells("CD_ID_ORIGEM").Value,, -1)
+                                    ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO_ITENS SET VL_COMISSAO =  ( " & Replace(Format(CDbl(dgv_Pesquisa.Rows(x).Cells("VL_COMISSAO").Value), "0.00"), ",", ".") & ") WHERE CD_ID = " & dgv_Pesquisa.Rows(x).Cells("CD_ID_ORIGEM").Value,, -1)
                                     'Atualiza Percentual DO VALOR DA VENDA
 
                                     ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO_ITENS SET PR_COMISSAO = (VL_COMISSAO / (VL_TOTAL + VL_IPI))*100 WHERE CD_ID = " & dgv_Pesquisa.Rows(x).Cells("CD_ID_ORIGEM").Value,, -1)
@@ -62,7 +62,7 @@ Partial Public Class frm_Comissao_Manutencao
 
                             Else
 
-                                ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_PDV_ITENS SET VL_COMISSAO =  ( " & Replace(Format(CDbl(dgv_Pesquisa.Rows(x).Cells("VL_COMISSAO").Value), "Standard"), ",", ".") & ")  WHERE CD_ID = " & dgv_Pesquisa.Rows(x).Cells("CD_ID_ORIGEM").Value,, -1)
+                                ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_PDV_ITENS SET VL_COMISSAO =  ( " & Replace(Format(CDbl(dgv_Pesquisa.Rows(x).Cells("VL_COMISSAO").Value), "0.00"), ",", ".") & ")  WHERE CD_ID = " & dgv_Pesquisa.Rows(x).Cells("CD_ID_ORIGEM").Value,, -1)
 
                                 'Atualiza Percentual DO VALOR DA VENDA
                                 ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_PDV_ITENS SET PR_COMISSAO = (VL_COMISSAO / (VL_TOTAL ))*100 WHERE CD_ID = " & dgv_Pesquisa.Rows(x).Cells("CD_ID_ORIGEM").Value,, -1)
@@ -373,7 +373,17 @@ Partial Public Class frm_Comissao_Manutencao
                             ElseIf Tipo_Campo <> "bit" Then
 
                                 'Sai Do Processo
-                                If Not IsNumeric(txt_Para.Text) Then Exit Sub
+                                If Not IsNumeric(txt_Para.Text) Then
+
+                                    MsgBox("Valor de Atualização deve ser Numérico! Atualização não pode Continuar.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+
+                                    Rst.Close()
+
+                                    Rst = Nothing
+
+                                    Exit Sub
+
+                                End If
 
                                 Select Case cmb_Campos.Text
 
@@ -381,7 +391,7 @@ Partial Public Class frm_Comissao_Manutencao
 
                                         Dim Cd_Vendedor As Long
 
-                                        If Not Long.TryParse(txt_Para.Text, Globalization.NumberStyles.Integer, Globalization.CultureInfo.InvariantCulture, Cd_Vendedor) Then Exit Sub
+                                        If Not Long.TryParse(txt_Para.Text, Globalization.NumberStyles.Integer, Globalization.CultureInfo.InvariantCulture, Cd_Vendedor) Then Rst.Close() : Rst = Nothing : Exit Sub
 
                                         Dim Vendedor_Sql As String = Cd_Vendedor.ToString(Globalization.CultureInfo.InvariantCulture)
 
@@ -389,6 +399,10 @@ Partial Public Class frm_Comissao_Manutencao
                                         If Funcoes.Busca_Count("TBL_ENTIDADES", "CD_ENTIDADE = " & Vendedor_Sql) <= 0 Then
 
                                             MsgBox("Nenhum VENDEDOR Localizado com o Código Informado para Atualização.", MsgBoxStyle.Critical, My.Application.Info.Title)
+
+                                            Rst.Close()
+
+                                            Rst = Nothing
 
                                             Exit Sub
 
