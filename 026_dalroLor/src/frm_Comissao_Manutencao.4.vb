@@ -47,14 +47,14 @@ Partial Public Class frm_Comissao_Manutencao
                                     ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO_SERVICOS SET VL_COMISSAO =  ( " & Replace(Format(CDbl(dgv_Pesquisa.Rows(x).Cells("VL_COMISSAO").Value), "0.00"), ",", ".") & ") WHERE CD_ID = " & dgv_Pesquisa.Rows(x).Cells("CD_ID_ORIGEM").Value,, -1)
                                     'Atualiza Percentual DO VALOR DA VENDA
 
-                                    ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO_SERVICOS SET PR_COMISSAO = (VL_COMISSAO / (VL_TOTAL + VL_ISS))*100 WHERE CD_ID = " & dgv_Pesquisa.Rows(x).Cells("CD_ID_ORIGEM").Value,, -1)
+                                    ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO_SERVICOS SET PR_COMISSAO = CASE WHEN (VL_TOTAL + VL_ISS) = 0 THEN 0 ELSE (VL_COMISSAO / (VL_TOTAL + VL_ISS))*100 END WHERE CD_ID = " & dgv_Pesquisa.Rows(x).Cells("CD_ID_ORIGEM").Value,, -1)
 
                                 Else
 
                                     ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO_ITENS SET VL_COMISSAO =  ( " & Replace(Format(CDbl(dgv_Pesquisa.Rows(x).Cells("VL_COMISSAO").Value), "0.00"), ",", ".") & ") WHERE CD_ID = " & dgv_Pesquisa.Rows(x).Cells("CD_ID_ORIGEM").Value,, -1)
                                     'Atualiza Percentual DO VALOR DA VENDA
 
-                                    ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO_ITENS SET PR_COMISSAO = (VL_COMISSAO / (VL_TOTAL + VL_IPI))*100 WHERE CD_ID = " & dgv_Pesquisa.Rows(x).Cells("CD_ID_ORIGEM").Value,, -1)
+                                    ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO_ITENS SET PR_COMISSAO = CASE WHEN (VL_TOTAL + VL_IPI) = 0 THEN 0 ELSE (VL_COMISSAO / (VL_TOTAL + VL_IPI))*100 END WHERE CD_ID = " & dgv_Pesquisa.Rows(x).Cells("CD_ID_ORIGEM").Value,, -1)
 
                                     Call Procedures.GravarMD5(String.Format("CD_ID = {0}", dgv_Pesquisa.Rows(x).Cells("CD_ID_ORIGEM").Value), "TBL_NOTAS_FATURAMENTO_ITENS", "")
 
@@ -65,7 +65,7 @@ Partial Public Class frm_Comissao_Manutencao
                                 ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_PDV_ITENS SET VL_COMISSAO =  ( " & Replace(Format(CDbl(dgv_Pesquisa.Rows(x).Cells("VL_COMISSAO").Value), "0.00"), ",", ".") & ")  WHERE CD_ID = " & dgv_Pesquisa.Rows(x).Cells("CD_ID_ORIGEM").Value,, -1)
 
                                 'Atualiza Percentual DO VALOR DA VENDA
-                                ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_PDV_ITENS SET PR_COMISSAO = (VL_COMISSAO / (VL_TOTAL ))*100 WHERE CD_ID = " & dgv_Pesquisa.Rows(x).Cells("CD_ID_ORIGEM").Value,, -1)
+                                ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_PDV_ITENS SET PR_COMISSAO = CASE WHEN VL_TOTAL = 0 THEN 0 ELSE (VL_COMISSAO / (VL_TOTAL ))*100 END WHERE CD_ID = " & dgv_Pesquisa.Rows(x).Cells("CD_ID_ORIGEM").Value,, -1)
 
                                 Call Procedures.GravarMD5(String.Format("CD_ID = {0}", dgv_Pesquisa.Rows(x).Cells("CD_ID_ORIGEM").Value), "TBL_PDV_ITENS", "")
 
@@ -309,14 +309,14 @@ Partial Public Class frm_Comissao_Manutencao
                                                 ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO_SERVICOS SET VL_COMISSAO = VL_COMISSAO + ( " & Replace(Format(CDbl(txt_Para.Text), "0.00"), ",", ".") & ") WHERE CD_ID = " & Rst.Fields("CD_ID_ORIGEM").Value,, -1)
                                                 'Atualiza Valor COMISSAO DO PERCENTUAL DE VALOR DA VENDA
 
-                                                ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO_SERVICOS SET PR_COMISSAO = (VL_COMISSAO / (VL_TOTAL + VL_ISS))*100 WHERE CD_ID = " & Rst.Fields("CD_ID_ORIGEM").Value,, -1)
+                                                ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO_SERVICOS SET PR_COMISSAO = CASE WHEN (VL_TOTAL + VL_ISS) = 0 THEN 0 ELSE (VL_COMISSAO / (VL_TOTAL + VL_ISS))*100 END WHERE CD_ID = " & Rst.Fields("CD_ID_ORIGEM").Value,, -1)
 
                                             Else
 
                                                 'Percentual de Comissão por Item
                                                 ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO_ITENS SET VL_COMISSAO = VL_COMISSAO + ( " & Format(CDbl(txt_Para.Text), "Standard").Replace(".", "").Replace(",", ".") + ") WHERE CD_ID = " & Rst.Fields("CD_ID_ORIGEM").Value,, -1)
                                                 'Atualiza Valor COMISSAO DO PERCENTUAL DE VALOR DA VENDA
-                                                ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO_ITENS SET PR_COMISSAO = (VL_COMISSAO / (VL_TOTAL + VL_IPI))*100 WHERE CD_ID = " & Rst.Fields("CD_ID_ORIGEM").Value,, -1)
+                                                ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_NOTAS_FATURAMENTO_ITENS SET PR_COMISSAO = CASE WHEN (VL_TOTAL + VL_IPI) = 0 THEN 0 ELSE (VL_COMISSAO / (VL_TOTAL + VL_IPI))*100 END WHERE CD_ID = " & Rst.Fields("CD_ID_ORIGEM").Value,, -1)
 
                                                 Call Procedures.GravarMD5(String.Format("CD_ID = {0}", Rst.Fields("CD_ID_ORIGEM").Value), "TBL_NOTAS_FATURAMENTO_ITENS", "")
 
@@ -328,7 +328,7 @@ Partial Public Class frm_Comissao_Manutencao
                                             'Percentual de Comissão por Item
                                             ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_PDV_ITENS SET VL_COMISSAO  = VL_COMISSAO + ( " & Replace(Format(CDbl(txt_Para.Text), "0.00"), ",", ".") & ")  WHERE CD_ID = " & Rst.Fields("CD_ID_ORIGEM").Value,, -1)
                                             'Atualiza Valor COMISSAO DO PERCENTUAL DE VALOR DA VENDA
-                                            ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_PDV_ITENS SET PR_COMISSAO = (VL_COMISSAO / (VL_TOTAL ))*100 WHERE CD_ID = " & Rst.Fields("CD_ID_ORIGEM").Value,, -1)
+                                            ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_PDV_ITENS SET PR_COMISSAO = CASE WHEN VL_TOTAL = 0 THEN 0 ELSE (VL_COMISSAO / (VL_TOTAL ))*100 END WHERE CD_ID = " & Rst.Fields("CD_ID_ORIGEM").Value,, -1)
 
                                             Call Procedures.GravarMD5(String.Format("CD_ID = {0}", Rst.Fields("CD_ID_ORIGEM").Value), "TBL_PDV_ITENS", "")
 
@@ -344,13 +344,13 @@ Partial Public Class frm_Comissao_Manutencao
 
                                                 ConexaoBd.CnBanco.Execute(String.Format("UPDATE TBL_NOTAS_FATURAMENTO_SERVICOS SET VL_COMISSAO = ({0}) WHERE CD_ID = {1}", Format(CDbl(txt_Para.Text), "Standard").Replace(".", "").Replace(",", "."), Rst.Fields("CD_ID_ORIGEM").Value),, -1)
 
-                                                ConexaoBd.CnBanco.Execute(String.Format("UPDATE TBL_NOTAS_FATURAMENTO_SERVICOS SET PR_COMISSAO = (VL_COMISSAO / (VL_TOTAL + VL_ISS))*100 WHERE CD_ID = {0}", Rst.Fields("CD_ID_ORIGEM").Value),, -1)
+                                                ConexaoBd.CnBanco.Execute(String.Format("UPDATE TBL_NOTAS_FATURAMENTO_SERVICOS SET PR_COMISSAO = CASE WHEN (VL_TOTAL + VL_ISS) = 0 THEN 0 ELSE (VL_COMISSAO / (VL_TOTAL + VL_ISS))*100 END WHERE CD_ID = {0}", Rst.Fields("CD_ID_ORIGEM").Value),, -1)
 
                                             Else
 
                                                 ConexaoBd.CnBanco.Execute(String.Format("UPDATE TBL_NOTAS_FATURAMENTO_ITENS SET VL_COMISSAO = ({0}) WHERE CD_ID = {1}", Format(CDbl(txt_Para.Text), "Standard").Replace(".", "").Replace(",", "."), Rst.Fields("CD_ID_ORIGEM").Value),, -1)
 
-                                                ConexaoBd.CnBanco.Execute(String.Format("UPDATE TBL_NOTAS_FATURAMENTO_ITENS SET PR_COMISSAO = (VL_COMISSAO / (VL_TOTAL + VL_IPI))*100 WHERE CD_ID = {0}", Rst.Fields("CD_ID_ORIGEM").Value),, -1)
+                                                ConexaoBd.CnBanco.Execute(String.Format("UPDATE TBL_NOTAS_FATURAMENTO_ITENS SET PR_COMISSAO = CASE WHEN (VL_TOTAL + VL_IPI) = 0 THEN 0 ELSE (VL_COMISSAO / (VL_TOTAL + VL_IPI))*100 END WHERE CD_ID = {0}", Rst.Fields("CD_ID_ORIGEM").Value),, -1)
 
                                                 Call Procedures.GravarMD5(String.Format("CD_ID = {0}", Rst.Fields("CD_ID_ORIGEM").Value), "TBL_NOTAS_FATURAMENTO_ITENS", "")
 
@@ -362,7 +362,7 @@ Partial Public Class frm_Comissao_Manutencao
                                             'Percentual de Comissão por Item
                                             ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_PDV_ITENS SET VL_COMISSAO =  ( " & Replace(Format(CDbl(txt_Para.Text), "0.00"), ",", ".") & ")  WHERE CD_ID = " & Rst.Fields("CD_ID_ORIGEM").Value,, -1)
                                             'Atualiza Valor COMISSAO DO PERCENTUAL DE VALOR DA VENDA
-                                            ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_PDV_ITENS SET PR_COMISSAO = (VL_COMISSAO / (VL_TOTAL ))*100 WHERE CD_ID = " & Rst.Fields("CD_ID_ORIGEM").Value,, -1)
+                                            ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_PDV_ITENS SET PR_COMISSAO = CASE WHEN VL_TOTAL = 0 THEN 0 ELSE (VL_COMISSAO / (VL_TOTAL ))*100 END WHERE CD_ID = " & Rst.Fields("CD_ID_ORIGEM").Value,, -1)
 
                                             Call Procedures.GravarMD5(String.Format("CD_ID = {0}", Rst.Fields("CD_ID_ORIGEM").Value), "TBL_PDV_ITENS", "")
 

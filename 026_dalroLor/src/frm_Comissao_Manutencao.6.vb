@@ -118,7 +118,7 @@ Partial Public Class frm_Comissao_Manutencao
             If CDbl(Vl_Comissao) > 0 AndAlso dgv_Pesquisa.Columns(e.ColumnIndex).Name <> "PR_COMISSAO" Then
                 ' Percentage is the amount over the item total, rounded to 2 places. Example:
                 ' 61.73 / 1234.56 * 100 gives 5.0002, stored as 5.
-                dgv_Pesquisa.CurrentRow.Cells("PR_COMISSAO").Value = Math.Round(CDbl(Vl_Comissao) / CDbl(Vl_Total) * 100, 2)
+                dgv_Pesquisa.CurrentRow.Cells("PR_COMISSAO").Value = If(CDbl(Vl_Total) = 0, 0, Math.Round(CDbl(Vl_Comissao) / CDbl(Vl_Total) * 100, 2))
 
                 ConexaoBd.CnBanco.Execute("UPDATE DBO.TMP_MANUTENCAO_COMISSAO_FATURAMENTO SET" &
                                           " VL_COMISSAO = " + Replace(CDbl(Vl_Comissao), ",", ".") +
