@@ -365,7 +365,7 @@ Partial Public Class frm_Clientes_Eventos
                                        System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                     e.Cancel = True
                 Else
-                    lbl_Status_Evento.Text = rsSQL_Box.Fields("DS_STATUS_EVENTOS").Value
+                    lbl_Status_Evento.Text = rsSQL_Box.Fields("DS_STATUS_EVENTOS").Value.ToString()
                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_Status_Evento, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                 End If
 
