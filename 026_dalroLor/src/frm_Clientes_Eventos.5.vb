@@ -154,7 +154,7 @@ Partial Public Class frm_Clientes_Eventos
             'Grava Cabecalho
             My.Forms.frm_Principal.st_Status.Text = "Aguarde Gerando Cabecalho OS."
             Application.DoEvents()
-            Dim DataAux As String = If(String.IsNullOrEmpty(txt_DtEvento.Text) Or Not IsDate(txt_DtEvento.Text), Busca_DataHora_Servidor(1), Date.ParseExact(txt_DtEvento.Text, "dd/MM/yyyy", Nothing))
+            Dim DataAux As String = If(String.IsNullOrEmpty(txt_DtEvento.Text) Or Not IsDate(txt_DtEvento.Text), Busca_DataHora_Servidor(1), CDate(txt_DtEvento.Text))
             Dim DataAgora As String = Busca_DataHora_Servidor(1)
 
             'ORDEM DE SERVIÇO
