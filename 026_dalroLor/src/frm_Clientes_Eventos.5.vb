@@ -200,13 +200,13 @@ Partial Public Class frm_Clientes_Eventos
             IdLancamento = Busca_Identity("TBL_ORDEM_SERVICO")
             GravarMD5(String.Format("CD_ORDEM = {0}", IdLancamento), "TBL_ORDEM_SERVICO", "")
 
+            ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_ENTIDADES_EVENTOS SET CD_ORDEM_SERVICO = '" & IdLancamento & "' WHERE CD_EVENTO = " & lbl_ID.Text & " AND CD_ENTIDADE = " & ed_Cliente.Text)
+
             My.Forms.frm_Principal.st_Status.Text = "Gravação Concluída com Sucesso."
 
             'TRANSACOES
             If Not Transacao_Finalizar(Me) Then Exit Sub
             Loading_Fim(False)
-
-            ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_ENTIDADES_EVENTOS SET CD_ORDEM_SERVICO = '" & IdLancamento & "' WHERE CD_EVENTO = " & lbl_ID.Text & " AND CD_ENTIDADE = " & ed_Cliente.Text)
 
             MsgBox("ORDEM DE SERVIÇO GERADA COM SUCESSO, CÓDIGO DE LANÇAMENTO: " & IdLancamento, vbInformation, My.Application.Info.Title)
 
