@@ -400,6 +400,7 @@ Partial Public Class frm_Compras_Configuracoes
             ' Empty text is reported before the txt_DescCampo comparison. Validation is not
             ' cancelled, so focus can still leave the field.
             If txt_Filial.Text = "" Then
+                lbl_Filial.Text = ""
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_Filial, "Código da Filial é Obrigatório.", ErrorIconAlignment.MiddleLeft)
                 Exit Sub
             End If
