@@ -71,10 +71,10 @@ Partial Public Class frm_Clientes_Eventos
                 With TbEntidade
                     If .RecordCount > 0 Then
                         ' A null column becomes the literal text NULL because each value is pasted
-                        ' straight into the INSERT, where it turns into SQL NULL. For example, a
-                        ' customer with no CD_CARTEIRA produces ", NULL," in the select list.
-                        xCarteira = If(IsDBNull(.Fields("CD_CARTEIRA").Value), "NULL", .Fields("CD_CARTEIRA").Value)
-                        xForma_Pagamento = If(IsDBNull(.Fields("CD_FORMA_PAGAMENTO").Value), "NULL", .Fields("CD_FORMA_PAGAMENTO").Value)
+                        ' straight into the INSERT, where it turns into SQL NULL. A null wallet or
+                        ' payment method is left blank, so the configured default below is used.
+                        xCarteira = If(IsDBNull(.Fields("CD_CARTEIRA").Value), "", .Fields("CD_CARTEIRA").Value)
+                        xForma_Pagamento = If(IsDBNull(.Fields("CD_FORMA_PAGAMENTO").Value), "", .Fields("CD_FORMA_PAGAMENTO").Value)
                         xFrete = If(IsDBNull(.Fields("CD_FRETE").Value), "NULL", .Fields("CD_FRETE").Value)
                         xVendedor = If(IsDBNull(.Fields("CD_VENDEDOR").Value), "NULL", .Fields("CD_VENDEDOR").Value)
                         xVendedor_Indicador = If(IsDBNull(.Fields("CD_VENDEDOR_INDICADOR").Value), "NULL", .Fields("CD_VENDEDOR_INDICADOR").Value)
@@ -106,8 +106,7 @@ Partial Public Class frm_Clientes_Eventos
 
             'Parte 2
             If Not IsDBNull(xCarteira) Then
-                ' This is blank only when no customer row was found. A null column arrives as
-                ' "NULL", is not blank, and is kept.
+                ' This is blank when no customer row was found or its column is null.
                 If Trim(xCarteira) = "" Then
                     xCarteira = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "CD_CARTEIRA", "TBL_CONFIGURACOES_ORCAMENTOS", "CD_EMPRESA = " & Codigo_Empresa & " AND CD_FILIAL = " & Codigo_Filial, "", "")
                 End If
