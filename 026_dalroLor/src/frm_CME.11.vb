@@ -178,6 +178,7 @@ Partial Public Class frm_CME
     End Sub
 
     Private Sub txt_CFOP_Servico_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_CFOP_Servico.Validating
+        Dim Rst_CFOP_Servico As New ADODB.Recordset
         Try
             If txt_CFOP_Servico.Text = txt_DescCampo Then
                 Exit Sub
@@ -191,7 +192,6 @@ Partial Public Class frm_CME
                 ' other queued messages, so input may be handled at this point.
                 Application.DoEvents()
 
-                Dim Rst_CFOP_Servico As New ADODB.Recordset
                 Dim SQL As String
 
                 With Rst_CFOP_Servico
@@ -227,8 +227,7 @@ Partial Public Class frm_CME
 
                     End If
 
-                    ' Closes the recordset before the reference is dropped. The Close is skipped
-                    ' if an earlier line throws.
+                    ' Closes the recordset before the reference is dropped.
                     .Close()
 
                 End With
@@ -243,6 +242,7 @@ Partial Public Class frm_CME
 
             End If
         Catch ex As Exception
+            Fechar_Recordset(Rst_CFOP_Servico)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -272,6 +272,7 @@ Partial Public Class frm_CME
     End Sub
 
     Private Sub txt_CFOP_ECF_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_CFOP_ECF.Validating
+        Dim Rst_CFOP_ECF As New ADODB.Recordset
         Try
             If txt_CFOP_ECF.Text = txt_DescCampo Then
                 Exit Sub
@@ -281,7 +282,6 @@ Partial Public Class frm_CME
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando CFOP ECF."
                 Application.DoEvents()
 
-                Dim Rst_CFOP_ECF As New ADODB.Recordset
                 Dim SQL As String
 
                 With Rst_CFOP_ECF
@@ -319,6 +319,7 @@ Partial Public Class frm_CME
 
             End If
         Catch ex As Exception
+            Fechar_Recordset(Rst_CFOP_ECF)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -359,6 +360,7 @@ Partial Public Class frm_CME
     End Sub
 
     Private Sub txt_CFOP_Contribuinte_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_CFOP_Contribuinte.Validating
+        Dim Rst_CFOP_Contribuinte As New ADODB.Recordset
         Try
             If txt_CFOP_Contribuinte.Text = txt_DescCampo Then
                 Exit Sub
@@ -370,7 +372,6 @@ Partial Public Class frm_CME
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando CFOP Contribuinte."
                 Application.DoEvents()
 
-                Dim Rst_CFOP_Contribuinte As New ADODB.Recordset
                 Dim SQL As String
 
                 With Rst_CFOP_Contribuinte
@@ -410,6 +411,7 @@ Partial Public Class frm_CME
 
             End If
         Catch ex As Exception
+            Fechar_Recordset(Rst_CFOP_Contribuinte)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub

@@ -8,6 +8,7 @@ Partial Public Class frm_CME
     ''' </summary>
     Private Sub txt_CFOP_NContribuinte_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_CFOP_NContribuinte.Validating
 
+        Dim myRecord As New ADODB.Recordset
         Try
 
             ' When the box holds Variaveis.txt_DescCampo, validation stops here with no lookup, so
@@ -24,7 +25,6 @@ Partial Public Class frm_CME
                 ' input is also processed at this point.
                 Application.DoEvents()
 
-                Dim myRecord As New ADODB.Recordset
                 Dim sSQL As String
 
                 With myRecord
@@ -76,6 +76,7 @@ Partial Public Class frm_CME
         Catch ex As Exception
             ' A database error ends here without setting e.Cancel, so focus leaves the box with no
             ' description checked.
+            Fechar_Recordset(myRecord)
             Call Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
 
@@ -142,6 +143,7 @@ Partial Public Class frm_CME
 
     Private Sub txt_SitTributaria_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_SitTributaria.Validating
 
+        Dim myRecord As New ADODB.Recordset
         Try
 
             ' Unlike the CFOP box, empty text is caught before the description check. It gets an
@@ -159,7 +161,6 @@ Partial Public Class frm_CME
 
                 Application.DoEvents()
 
-                Dim myRecord As New ADODB.Recordset
                 Dim sSQL As String
 
                 With myRecord
@@ -200,6 +201,7 @@ Partial Public Class frm_CME
             End If
 
         Catch ex As Exception
+            Fechar_Recordset(myRecord)
             Call Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
 
@@ -383,6 +385,7 @@ Partial Public Class frm_CME
 
     Private Sub txt_Codigo_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Codigo.Validating
 
+        Dim myRecord As New ADODB.Recordset
         Try
 
             ' The same early exit as the other boxes: Variaveis.txt_DescCampo skips the search.
@@ -392,8 +395,6 @@ Partial Public Class frm_CME
             ' Non-numeric or empty text does no search and shows no error; only an existing
             ' numeric code loads a record.
             If IsNumeric(txt_Codigo.Text) Then
-
-                Dim myRecord As New ADODB.Recordset
 
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Dados."
 
@@ -457,6 +458,7 @@ Partial Public Class frm_CME
             frm_Principal.st_Status.Text = "Pronto."
 
         Catch ex As Exception
+            Fechar_Recordset(myRecord)
             Call Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
 
@@ -489,6 +491,7 @@ Partial Public Class frm_CME
 
     Private Sub txt_SitTributaria_IPI_Entrada_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_SitTributaria_IPI_Entrada.Validating
 
+        Dim myRecord As New ADODB.Recordset
         Try
 
             ' An empty code is flagged without cancel, the same as the tax situation box.
@@ -507,7 +510,6 @@ Partial Public Class frm_CME
 
                 Application.DoEvents()
 
-                Dim myRecord As New ADODB.Recordset
                 Dim sSQL As String
 
                 With myRecord
@@ -550,6 +552,7 @@ Partial Public Class frm_CME
             End If
 
         Catch ex As Exception
+            Fechar_Recordset(myRecord)
             Call Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
 

@@ -208,6 +208,7 @@ Partial Public Class frm_CME
     End Sub
 
     Private Sub txt_Empresa_Validating(sender As Object, e As CancelEventArgs) Handles txt_Empresa.Validating
+        Dim rs_Empresa As New ADODB.Recordset
         Try
             If txt_Empresa.Text = "" Then
                 Call Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Empresa, "Código da Empresa é Obrigatório.", ErrorIconAlignment.MiddleLeft)
@@ -223,7 +224,6 @@ Partial Public Class frm_CME
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Empresa."
                 Application.DoEvents()
 
-                Dim rs_Empresa As New ADODB.Recordset
                 Dim rq As String
 
                 With rs_Empresa
@@ -250,6 +250,7 @@ Partial Public Class frm_CME
                 Call Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Empresa, "Código da Empresa é Obrigatório.", ErrorIconAlignment.MiddleLeft)
             End If
         Catch ex As Exception
+            Fechar_Recordset(rs_Empresa)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -288,6 +289,7 @@ Partial Public Class frm_CME
     End Sub
 
     Private Sub txt_Tipo_Credito_PisCofins_Validating(sender As Object, e As CancelEventArgs) Handles txt_Tipo_Credito_PisCofins.Validating
+        Dim rs_Consulta As New ADODB.Recordset
         Try
             If txt_Tipo_Credito_PisCofins.Text = Variaveis.txt_DescCampo Then
                 Exit Sub
@@ -303,7 +305,6 @@ Partial Public Class frm_CME
                                             " OR SUBSTRING(CD_TABELA_SPED, 1, 6) = '4.3.07'" &
                                             " OR SUBSTRING(CD_TABELA_SPED, 1, 6) = '4.3.09')"
 
-                Dim rs_Consulta As New ADODB.Recordset
                 Dim rq As String
 
                 With rs_Consulta
@@ -329,6 +330,7 @@ Partial Public Class frm_CME
                 Call Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Tipo_Credito_PisCofins, "", ErrorIconAlignment.MiddleLeft)
             End If
         Catch ex As Exception
+            Fechar_Recordset(rs_Consulta)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -367,6 +369,7 @@ Partial Public Class frm_CME
     End Sub
 
     Private Sub txt_Tipo_Debito_PisCofins_Validating(sender As Object, e As CancelEventArgs) Handles txt_Tipo_Debito_PisCofins.Validating
+        Dim rs_Consulta As New ADODB.Recordset
         Try
             If txt_Tipo_Debito_PisCofins.Text = Variaveis.txt_DescCampo Then
                 Exit Sub
@@ -382,7 +385,6 @@ Partial Public Class frm_CME
                                             " AND SUBSTRING(CD_TABELA_SPED, 1, 6) <> '4.3.07'" &
                                             " AND SUBSTRING(CD_TABELA_SPED, 1, 6) <> '4.3.09')"
 
-                Dim rs_Consulta As New ADODB.Recordset
                 Dim rq As String
 
                 With rs_Consulta
@@ -407,6 +409,7 @@ Partial Public Class frm_CME
                 Call Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Tipo_Debito_PisCofins, "", ErrorIconAlignment.MiddleLeft)
             End If
         Catch ex As Exception
+            Fechar_Recordset(rs_Consulta)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub

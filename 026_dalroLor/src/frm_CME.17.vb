@@ -364,6 +364,7 @@ Partial Public Class frm_CME
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
     Private Sub txt_Anexo_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Anexo.Validating
+        Dim Rst As New ADODB.Recordset
         Try
             ' When the text still equals Variaveis.txt_DescCampo no lookup is made and the error
             ' icon is left as it is.
@@ -378,7 +379,6 @@ Partial Public Class frm_CME
                 ' DoEvents lets the status text repaint before the query runs.
                 Application.DoEvents()
 
-                Dim Rst As New ADODB.Recordset
                 Dim Sql As String = ""
 
                 With Rst
@@ -407,6 +407,7 @@ Partial Public Class frm_CME
                 Provider_Erro(frm_Principal.ErrorProvider, txt_Anexo, "", ErrorIconAlignment.MiddleLeft)
             End If
         Catch ex As Exception
+            Fechar_Recordset(Rst)
             Trata_Erros(ex.Message + vbCrLf + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -460,6 +461,7 @@ Partial Public Class frm_CME
     End Sub
 
     Private Sub txt_Operacao_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Operacao.Validating
+        Dim Rst As New Recordset
         Try
             ' When the text still equals Variaveis.txt_DescCampo no lookup is made and the error
             ' icon is left as it is.
@@ -474,7 +476,6 @@ Partial Public Class frm_CME
                 ' DoEvents lets the status text repaint before the query runs.
                 Application.DoEvents()
 
-                Dim Rst As New Recordset
                 Dim Sql As String = ""
 
                 With Rst
@@ -503,6 +504,7 @@ Partial Public Class frm_CME
                 Provider_Erro(frm_Principal.ErrorProvider, txt_Operacao, "", ErrorIconAlignment.MiddleLeft)
             End If
         Catch ex As Exception
+            Fechar_Recordset(Rst)
             Trata_Erros(ex.Message + vbCrLf + "Natureza do Evento: " + Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
