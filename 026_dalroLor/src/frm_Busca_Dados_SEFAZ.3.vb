@@ -169,13 +169,13 @@ Partial Public Class frm_Busca_Dados_SEFAZ
             frm_Clientes.txt_Cidade.Text = entidade.Cd_Cidade
         End If
 
-        ' The city label must be set before the state is appended. If the city is blank but the
-        ' state is not, "/" plus the state is appended to whatever the label already shows.
+        ' The city label must be set before the state is appended. If the city is blank, the label
+        ' keeps its old text.
         If Trim(entidade.Ds_Cidade) <> "" Then
             frm_Clientes.lbl_Cidade.Text = entidade.Ds_Cidade
         End If
 
-        If Trim(entidade.Ds_UF) <> "" Then
+        If Trim(entidade.Ds_Cidade) <> "" AndAlso Trim(entidade.Ds_UF) <> "" Then
             frm_Clientes.lbl_Cidade.Text += "/" + entidade.Ds_UF
         End If
 
@@ -255,7 +255,7 @@ Partial Public Class frm_Busca_Dados_SEFAZ
             frm_Clientes_Simplificado.lbl_Cidade.Text = entidade.Ds_Cidade
         End If
 
-        If Trim(entidade.Ds_UF) <> "" Then
+        If Trim(entidade.Ds_Cidade) <> "" AndAlso Trim(entidade.Ds_UF) <> "" Then
             frm_Clientes_Simplificado.lbl_Cidade.Text += "/" + entidade.Ds_UF
         End If
 
