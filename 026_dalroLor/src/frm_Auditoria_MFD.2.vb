@@ -166,12 +166,12 @@ Partial Public Class frm_Auditoria_MFD
     Private Function X_Achou_Diferenca_De_Item_Sistema(ByRef TbTmpItens As ADODB.Fields, ByRef CdPdv As String) As Boolean
 
         Dim x_Achou_Jogou_Na_Temp As Boolean = False
+        Dim Tb_Sistema As New ADODB.Recordset
 
         Try
 
             Dim Sql As String = String.Empty
 
-            Dim Tb_Sistema As New ADODB.Recordset
             With Tb_Sistema
                 .ActiveConnection = CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClientBatch
@@ -221,6 +221,7 @@ Partial Public Class frm_Auditoria_MFD
             Return x_Achou_Jogou_Na_Temp
 
         Catch ex As Exception
+            Fechar_Recordset(Tb_Sistema)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
             Return True
         End Try
