@@ -1080,7 +1080,7 @@ Partial Public Class frm_Auditoria_MFD
                                                 If CDbl(Nr_Padrao_Dia_Vencimento) > 0 Then
                                                     If CDate(Dt_Prox_Envio).Month = 2 Then
                                                         'se Nr_Padrao_Dia_Vencimento for maior que o ultimo dia do mes, então o sistema altera para 28 ou 29 ou 30 ou 31,depende do mes.
-                                                        Dt_Prox_Envio = "28" & "/" & CStr(CDate(Dt_Prox_Envio).Month()) & "/" & CStr(CDate(Dt_Prox_Envio).Year())
+                                                        Dt_Prox_Envio = CStr(Math.Min(CInt(CDbl(Nr_Padrao_Dia_Vencimento)), System.DateTime.DaysInMonth(CDate(Dt_Prox_Envio).Year(), 2))) & "/" & CStr(CDate(Dt_Prox_Envio).Month()) & "/" & CStr(CDate(Dt_Prox_Envio).Year())
                                                     Else
                                                         Dt_Prox_Envio = Format(CDbl(Nr_Padrao_Dia_Vencimento), "00") & "/" & Format(CDbl(CDate(Dt_Prox_Envio).Month()), "00") & "/" & Format(CDbl(CDate(Dt_Prox_Envio).Year()), "0000")
                                                     End If
