@@ -79,4 +79,36 @@ Public Class Auditoria_MFD_Avaliacao_Mercado_Tests
         Assert.Equal("|||", Depois)
     End Sub
 
+    ''' <summary>
+    ''' Evaluation 1 of our 100.00 against competitors at 120.00 and 90.00, average cost 80.00, put in the report's
+    ''' table: its market average is 105.00, the competitors' mean, not the average cost.
+    ''' </summary>
+    <Fact>
+    Public Sub Relatorio_da_avaliacao_leva_o_valor_medio_de_mercado()
+        Dim Valores As String() = Nothing
+        Dim Colunas As String = "CD_MATERIAL, DS_MATERIAL, VL_VENDA, VL_MINIMO_VENDA, VL_CUSTO_MEDIO, VL_CUSTO_REPOSICAO, DT_AVALIACAO, CD_AVALIADOR, DS_AVALIADOR, DS_OBS, CD_CONCORRENTE, DS_CONCORRENTE, VL_VENDA_CONCORRENTE"
+        Tela_Teste.Na_Filial("g2_avaliacao_mercado",
+            Tela_Teste.Tabela_Relatorio("SEL_AVALIACAO_MERCADO_TMP", "CD_ID, " & Colunas) &
+            "INSERT INTO SEL_AVALIACAO_MERCADO_TMP (CD_ID, CD_MATERIAL, VL_VENDA, VL_CUSTO_MEDIO, CD_CONCORRENTE, VL_VENDA_CONCORRENTE) VALUES (1, 50, 100, 80, 1, 120), (1, 50, 100, 80, 2, 90); " &
+            Tela_Teste.Tabela_Relatorio("TMP_AVALIACAO_MERCADO", "CD_USUARIO, CD_AVALIACAO, " & Colunas & ", VL_MEDIO_MERCADO, PC_CUSTO_MEDIO_MENOR, PC_CUSTO_MEDIO_MAIOR, PC_CUSTO_MEDIO_CUSTO_MEDIO, NR_POSICAO"),
+            AddressOf Traducao,
+            Sub()
+                Using Tela As New frm_Avaliacao_Mercado
+                    Dim Campo = Function(Nome As String) Tela_Teste.Achar(Of Control)(Tela, Nome)
+                    Campo("lbl_Cod").Text = "1"
+                    Campo("txt_VlUnitario").Text = "100"
+                    For I = 1 To 5
+                        Campo("txt_VlUnit_Concorrente" & I).Text = "0"
+                    Next
+                    Campo("txt_VlUnit_Concorrente1").Text = "120"
+                    Campo("txt_VlUnit_Concorrente2").Text = "90"
+                    Campo("txt_VlCustoMedio").Text = "80"
+                    Tela_Teste.Chamar(Tela, "Calcula_Custos")
+                    Tela.Carrega_Temporaria()
+                End Using
+                Valores = Tela_Teste.Linhas("SELECT DISTINCT CAST(VL_MEDIO_MERCADO AS VARCHAR(20)) FROM TMP_AVALIACAO_MERCADO WHERE CD_USUARIO = 1")
+            End Sub)
+        Assert.Equal({"105.00"}, Valores)
+    End Sub
+
 End Class
