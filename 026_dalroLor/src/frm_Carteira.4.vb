@@ -195,8 +195,10 @@ Private Sub Gravar(ByVal Comando As Byte)
 
         If Not String.IsNullOrEmpty(Me.txtCaminhoArquivoCarteiraDeposito.Text) Then
             ' The PDF is read before validation. The result is empty when the file does not
-            ' exist or cannot be read, and the read error is reported inside the function.
+            ' exist and Nothing when it cannot be read; the read error is reported inside the
+            ' function and the save stops.
             ArquivoConvertido = ObterArquivoPdfConvertido()
+            If ArquivoConvertido Is Nothing Then Exit Sub
 
         End If
 
@@ -283,7 +285,8 @@ Private Sub Gravar(ByVal Comando As Byte)
 
             If IsNumeric(Me.txt_Tipo_Servico.Text) Then
                 .Fields("NR_TIPO_SERVICO_DDA").Value = Me.txt_Tipo_Servico.Text
-
+            Else
+                .Fields("NR_TIPO_SERVICO_DDA").Value = DBNull.Value
             End If
 
             If IsNumeric(Me.txt_ContaCorrenteFluxo.Text) Then
@@ -335,6 +338,7 @@ Private Function ObterArquivoPdfConvertido() As String
 
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
+            Return Nothing
         End Try
     End If
     Return ""
