@@ -488,13 +488,19 @@ Public Class frm_Centro_Custos
 
                 ' When the code is not yet used for this company, a new row is appended and the
                 ' creator is recorded. Otherwise the fields are written onto the current row of
-                ' TbCentroCusto, so that recordset must still hold the row Localizar loaded for
-                ' this same code.
+                ' TbCentroCusto when it holds the row Localizar loaded for this same code; if it
+                ' does not, the code is already taken, so a new code is generated and appended.
                 If Verifica_Existe(CType(txt_Codigo.Text, Long), "TBL_CUSTOS_CENTRO_CUSTOS", "CD_CENTRO_CUSTO", Codigo_Empresa) = False Then
 
                     .AddNew()
                     ' CD_USUARIO is written only when the row is created, so the creator is kept
                     ' on later saves. CD_USUARIOAT is written on every save.
+                    .Fields("CD_USUARIO").Value = Codigo_Usuario
+
+                ElseIf .BOF OrElse .EOF OrElse CStr(.Fields("CD_CENTRO_CUSTO").Value) <> Me.txt_Codigo.Text Then
+
+                    txt_Codigo.Text = Busca_MaxItem("CD_CENTRO_CUSTO", "TBL_CUSTOS_CENTRO_CUSTOS")
+                    .AddNew()
                     .Fields("CD_USUARIO").Value = Codigo_Usuario
 
                 End If
@@ -783,18 +789,18 @@ Public Class frm_Centro_Custos
             Application.DoEvents()
 
             With CnBanco
-                ' Only the listed columns are copied. NR_DESPESA_DRE and NR_CONFIG_MOVIMENTACAO
-                ' are not in the list, so the copy does not carry them over. Creator and updater
+                ' Only the listed columns are copied, including NR_DESPESA_DRE and
+                ' NR_CONFIG_MOVIMENTACAO. Creator and updater
                 ' are both the current user, and both dates come from GETDATE().
                 .Execute("INSERT INTO DBO.TBL_CUSTOS_CENTRO_CUSTOS (CD_CENTRO_CUSTO, CD_EMPRESA," &
                          "           CD_USUARIO," &
                          "             CD_USUARIOAT," &
-                         "       DS_CENTRO_CUSTO, DS_CLASSIFICACAO, DT_CADASTRO, DT_ATUALIZACAO, X_TIPO, DS_OBS, X_ATIVO)" &
+                         "       DS_CENTRO_CUSTO, DS_CLASSIFICACAO, DT_CADASTRO, DT_ATUALIZACAO, X_TIPO, DS_OBS, X_ATIVO, NR_DESPESA_DRE, NR_CONFIG_MOVIMENTACAO)" &
                          "SELECT " &
                          "                                " & CodigoCentroCusto & ", " & Codigo_Empresa & ", " &
                          Codigo_Usuario & ", " &
                          Codigo_Usuario & ", " &
-                         "DS_CENTRO_CUSTO, DS_CLASSIFICACAO, GETDATE(),   GETDATE(),      X_TIPO, DS_OBS, X_ATIVO" &
+                         "DS_CENTRO_CUSTO, DS_CLASSIFICACAO, GETDATE(),   GETDATE(),      X_TIPO, DS_OBS, X_ATIVO, NR_DESPESA_DRE, NR_CONFIG_MOVIMENTACAO" &
                          " FROM DBO.TBL_CUSTOS_CENTRO_CUSTOS" &
                          " WHERE CD_CENTRO_CUSTO = " & Me.lbl_Cod.Text & " AND CD_EMPRESA = " & Codigo_Empresa)
             End With
