@@ -323,6 +323,9 @@ Public Class frm_ChavesPix
 
     Private Sub Gravar(ByVal Comando As Byte)
 
+        Dim bLimpaPadrao As Boolean = False
+        Dim bTransacao As Boolean = False
+
         Try
 
             If btn_Salvar.Enabled = False Then Exit Sub
@@ -383,10 +386,9 @@ Public Class frm_ChavesPix
                         cmbChavePadrao.SelectedIndex = 0
                         Application.DoEvents()
                     Else
-                        ' This UPDATE runs on its own, before the duplicate check and the record
-                        ' save below. After it, no key of the entity is default until the current
-                        ' one is written with X_CHAVE_PADRAO = 1.
-                        ConexaoBd.CnBanco.Execute(" UPDATE TBL_ENTIDADES_CHAVE_PIX SET X_CHAVE_PADRAO = 0 WHERE CD_ENTIDADE = " & txt_CdEntidade.Text)
+                        ' The other keys of the entity lose the default flag only when the current
+                        ' record is saved below, in the same transaction as that save.
+                        bLimpaPadrao = True
                     End If
                 End If
             End If
@@ -453,7 +455,16 @@ Public Class frm_ChavesPix
                 .Fields("X_CHAVE_PADRAO").Value = cmbChavePadrao.SelectedIndex
                 .Fields("DS_OBS").Value = txt_OBS.Text
                 .Fields("DT_ATUALIZACAO").Value = Busca_DataHora_Servidor(4)
+                If bLimpaPadrao Then
+                    ConexaoBd.CnBanco.BeginTrans()
+                    bTransacao = True
+                    ConexaoBd.CnBanco.Execute(" UPDATE TBL_ENTIDADES_CHAVE_PIX SET X_CHAVE_PADRAO = 0 WHERE CD_ENTIDADE = " & txt_CdEntidade.Text)
+                End If
                 .Update()
+                If bTransacao Then
+                    ConexaoBd.CnBanco.CommitTrans()
+                    bTransacao = False
+                End If
             End With
 
             frm_Principal.st_Status.Text = "Gravação Concluída com Sucesso."
@@ -470,6 +481,7 @@ Public Class frm_ChavesPix
         Catch ex As Exception
             ' Drops the pending AddNew or field changes so the recordset is not left mid-edit.
             If TbChaves.State = 1 AndAlso Not TbChaves.BOF AndAlso Not TbChaves.EOF Then TbChaves.CancelUpdate()
+            If bTransacao Then ConexaoBd.CnBanco.RollbackTrans()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
 
@@ -590,6 +602,8 @@ Public Class frm_ChavesPix
             If Not Me.ActiveControl Is Nothing Then txt_DescCampo = Me.ActiveControl.Text
 
             Call Controla_Botoes(4)
+
+            Call Loading_Fim(False)
 
             frm_Principal.st_Status.Text = "Pronto."
 
@@ -765,6 +779,7 @@ Public Class frm_ChavesPix
                 If recordset.RecordCount = 0 Then
                     MsgBox("É obrigatório informar ao menos uma Chave Pix como Padrão. Favor Corrigir!", vbExclamation + vbOKOnly, My.Application.Info.Title)
                     e.Cancel = True
+                    Fechar_Recordset(recordset)
                     Exit Sub
                 End If
 
@@ -796,9 +811,9 @@ Public Class frm_ChavesPix
                     End Select
                 End If
 
-                frm_Principal.ErrorProvider.Clear()
                 ' Any error left on the provider, e.g. from Gravar, keeps the form open.
                 e.Cancel = Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider)
+                If Not e.Cancel Then frm_Principal.ErrorProvider.Clear()
 
             End If
 
@@ -931,7 +946,7 @@ Public Class frm_ChavesPix
         ElseIf cmbTipoChave.SelectedIndex = 2 Then
             If Len(txt_Chave.Text.Replace(".", "").Replace("-", "").Replace("/", "")) = 14 Then
                 If Len(txt_Chave.Text) <= 14 OrElse UtilitarioTexto.CnpjValido(txt_Chave.Text.Replace(".", "").Replace("-", "").Replace("/", "")) = False Then
-                    If Mid(txt_Chave.Text, 1, 3) <> "." Then
+                    If Mid(txt_Chave.Text, 3, 1) <> "." Then
                         ' Example: "12345678000195" becomes "12.345.678/0001-95".
                         txt_Chave.Text = Mid(txt_Chave.Text, 1, 2) & "." & Mid(txt_Chave.Text, 3, 3) & "." & Mid(txt_Chave.Text, 6, 3) & "/" & Mid(txt_Chave.Text, 9, 4) & "-" & Mid(txt_Chave.Text, 13, 2)
                     End If
