@@ -433,6 +433,7 @@ Public Class frm_Cidades
                         Exit Sub
                     Case vbYes
                         Call Gravar(0)
+                        If btn_Salvar.Enabled = True Then e.Cancel = True : Exit Sub
                     Case vbNo
                         frm_Principal.ErrorProvider.Clear()
                         If e.CloseReason = CloseReason.MdiFormClosing Then
