@@ -447,6 +447,7 @@ Public Class frm_Clientes_Vendedores
                 ' state they had before the search.
                 If .RecordCount <= 0 Then
                     Controla_Botoes(4)
+                    Loading_Fim(False)
                     Exit Sub
                 End If
 
