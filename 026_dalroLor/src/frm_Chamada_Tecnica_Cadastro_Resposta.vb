@@ -76,7 +76,13 @@ Public Class frm_Chamada_Tecnica_Cadastro_Resposta
                 frm_Principal.st_Status.Text = "Aguarde... Configurando Email's de Envio."
                 Application.DoEvents()
 
-                Dim emailto As New System.Net.Mail.MailAddress(Emails, "")
+                Dim emailto As System.Net.Mail.MailAddress
+                Try
+                    emailto = New System.Net.Mail.MailAddress(Emails, "")
+                Catch ex As FormatException
+                    Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name)
+                    Continue For
+                End Try
                 Dim message As New System.Net.Mail.MailMessage(emailFrom, emailto)
                 message.IsBodyHtml = True
 
@@ -132,6 +138,7 @@ Public Class frm_Chamada_Tecnica_Cadastro_Resposta
 
         Loading_Fim()
 
+        smtp.Dispose()
         smtp = Nothing
 
         Me.Cursor = Cursors.Default
@@ -215,6 +222,7 @@ Public Class frm_Chamada_Tecnica_Cadastro_Resposta
     End Sub
     Private Sub Relatorio()
         Dim MeuRelatorio As New CrystalDecisions.CrystalReports.Engine.ReportDocument
+        Dim Rel_Exibido As Boolean = False
 
         Try
             If Not IsNumeric(lbl_Cod.Text) Then
@@ -337,6 +345,11 @@ Public Class frm_Chamada_Tecnica_Cadastro_Resposta
             frm_Relatorio.MdiParent = frm_Principal
             frm_Relatorio.WindowState = FormWindowState.Maximized
             frm_Relatorio.Show()
+            Rel_Exibido = True
+            AddHandler frm_Relatorio.Disposed, Sub()
+                                                   MeuRelatorio.Close()
+                                                   MeuRelatorio.Dispose()
+                                               End Sub
 
             If IO.File.Exists(My.Application.Info.DirectoryPath & "\RelatoriosPDF\Relatorio_" & Sessao_ID & ".pdf") Then
                 IO.File.Delete(My.Application.Info.DirectoryPath & "\RelatoriosPDF\Relatorio_" & Sessao_ID & ".pdf")
@@ -349,9 +362,11 @@ Public Class frm_Chamada_Tecnica_Cadastro_Resposta
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name)
         Finally
-            MeuRelatorio.Close()
-            MeuRelatorio.Dispose()
-            MeuRelatorio = Nothing
+            If Not Rel_Exibido Then
+                MeuRelatorio.Close()
+                MeuRelatorio.Dispose()
+                MeuRelatorio = Nothing
+            End If
         End Try
     End Sub
     Private Sub Novo(ByVal Comando As Byte)
@@ -536,6 +551,8 @@ Public Class frm_Chamada_Tecnica_Cadastro_Resposta
             If TbPermissoes.State = 1 Then TbPermissoes.Close()
             TbPermissoes = Nothing
 
+            If CnBanco_Remoto.State = 1 Then CnBanco_Remoto.Close()
+
             Libera_Form(Me)
 
         Catch ex As Exception
@@ -635,6 +652,7 @@ Public Class frm_Chamada_Tecnica_Cadastro_Resposta
 
             If Not Conexao_Remota() Then
                 Me.Close()
+                Exit Sub
             End If
 
             st_Pesquisa.Text = "Aguarde... Buscando Dados da Empresa."
