@@ -65,6 +65,7 @@ Public Class frm_Chamada_Tecnica_Cadastro
 
         Dim Ler_Texto As New StreamReader(Assembly_Pai.GetManifestResourceStream("dalroLor.email_Chamados.htm"), Encoding.UTF7)
         Ds_Texto_Html = Ler_Texto.ReadToEnd
+        Ler_Texto.Close()
 
         Dim SMTP_Mail As New SmtpClient("smtp.empresa.example", "587")
         SMTP_Mail.EnableSsl = False
@@ -597,6 +598,8 @@ Public Class frm_Chamada_Tecnica_Cadastro
                 If .State = 1 Then .Close()
             End With
             TbPermissoes = Nothing
+
+            If CnBanco_Remoto.State = 1 Then CnBanco_Remoto.Close()
 
             Libera_Form(Me)
 
