@@ -252,10 +252,13 @@ Partial Public Class frm_Clientes
 
     Private Sub btnEmpresaConvenio_Click(sender As Object, e As EventArgs) Handles btn_Empresa_Convenio.Click
         Try
-            ' The modal search must close before this line runs. The lookup then uses whatever
-            ' Codigo_Pesquisado holds at that point.
+            ' The modal search must close before this line runs. The lookup then runs only when
+            ' a row was chosen, since Codigo_Pesquisado is reset to 0 before the search opens.
+            Codigo_Pesquisado = 0
             Call GerarFormularioEmpresaConvenio()
-            Call BuscaNomePesquisaSecundaria(Codigo_Pesquisado, "TBL_ENTIDADES", Me.lbl_Empresa_Convenio, Me.txt_Empresa_Convenio, "DS_ENTIDADE", "CD_ENTIDADE", "", False, False)
+            If Codigo_Pesquisado > 0 Then
+                Call BuscaNomePesquisaSecundaria(Codigo_Pesquisado, "TBL_ENTIDADES", Me.lbl_Empresa_Convenio, Me.txt_Empresa_Convenio, "DS_ENTIDADE", "CD_ENTIDADE", "", False, False)
+            End If
             Call Provider_Erro(frm_Principal.ErrorProvider, txt_Empresa_Convenio, "", ErrorIconAlignment.MiddleLeft)
 
         Catch ex As Exception
