@@ -81,6 +81,7 @@ Partial Public Class frm_Clientes
             ' Non-numeric text, including an empty field, clears the description and the error
             ' without cancelling, so the field can be left blank.
             If IsNumeric(txt_Atividade.Text) Then
+                If Trim(txt_Atividade.Text) Like "*[!0-9]*" Then Provider_Erro(frm_Principal.ErrorProvider, txt_Atividade, "Nenhuma Atividade com este Código.", ErrorIconAlignment.MiddleLeft) : e.Cancel = True : Exit Sub
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Atividade Federal."
                 ' DoEvents lets the status bar repaint before the query blocks the UI thread.
                 Application.DoEvents()

@@ -292,6 +292,7 @@ Partial Public Class frm_Clientes
 			' untouched.
 			If txt_Origem.Text = txt_DescCampo Then Exit Sub
 			If IsNumeric(txt_Origem.Text) Then
+				If Trim(txt_Origem.Text) Like "*[!0-9]*" Then Provider_Erro(frm_Principal.ErrorProvider, txt_Origem, "Nenhuma Origem com este Código.", ErrorIconAlignment.MiddleLeft) : e.Cancel = True : Exit Sub
 				frm_Principal.st_Status.Text = "Aguarde... Pesquisando Origem."
 				' Lets the status text repaint before the query blocks the UI thread.
 				Application.DoEvents()
@@ -452,6 +453,7 @@ Partial Public Class frm_Clientes
 		Try
 			If txt_Vendedor.Text = txt_DescCampo Then Exit Sub
 			If IsNumeric(txt_Vendedor.Text) Then
+				If Trim(txt_Vendedor.Text) Like "*[!0-9]*" Then Provider_Erro(frm_Principal.ErrorProvider, txt_Vendedor, "Nenhum Vendedor com este Código.", ErrorIconAlignment.MiddleLeft) : e.Cancel = True : Exit Sub
 				frm_Principal.st_Status.Text = "Aguarde... Pesquisando Vendedor."
 				Application.DoEvents()
 

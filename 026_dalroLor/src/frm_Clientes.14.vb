@@ -192,6 +192,7 @@ Partial Public Class frm_Clientes
             End If
 
             If IsNumeric(txt_Carteira.Text) Then
+                If Trim(txt_Carteira.Text) Like "*[!0-9]*" Then Call Provider_Erro(frm_Principal.ErrorProvider, txt_Carteira, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft) : e.Cancel = True : Exit Sub
 
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Carteira."
                 Application.DoEvents()
@@ -307,6 +308,7 @@ Partial Public Class frm_Clientes
             End If
 
             If IsNumeric(txt_Tabela_Preco.Text) Then
+                If Trim(txt_Tabela_Preco.Text) Like "*[!0-9]*" Then Call Provider_Erro(frm_Principal.ErrorProvider, txt_Tabela_Preco, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft) : e.Cancel = True : Exit Sub
 
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela de Preço."
                 Application.DoEvents()
@@ -425,6 +427,7 @@ Partial Public Class frm_Clientes
             End If
 
             If IsNumeric(txt_Transportador.Text) Then
+                If Trim(txt_Transportador.Text) Like "*[!0-9]*" Then Call Provider_Erro(frm_Principal.ErrorProvider, txt_Transportador, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft) : e.Cancel = True : Exit Sub
 
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Transportador."
                 Application.DoEvents()
@@ -544,6 +547,7 @@ Partial Public Class frm_Clientes
             End If
 
             If IsNumeric(txt_Transportador_Redespacho.Text) Then
+                If Trim(txt_Transportador_Redespacho.Text) Like "*[!0-9]*" Then Call Provider_Erro(frm_Principal.ErrorProvider, txt_Transportador_Redespacho, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft) : e.Cancel = True : Exit Sub
 
                 ' The status text is the same as the one used for the carrier lookup.
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Transportador."

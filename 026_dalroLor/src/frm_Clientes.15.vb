@@ -135,6 +135,7 @@ Partial Public Class frm_Clientes
 
             ' Only numeric text reaches the query below, where it is placed into the SQL as is.
             If IsNumeric(txt_Cidade_Cobranca.Text) Then
+                If Trim(txt_Cidade_Cobranca.Text) Like "*[!0-9]*" Then Provider_Erro(frm_Principal.ErrorProvider, txt_Cidade_Cobranca, "Nenhum Registro com este Código.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft) : e.Cancel = True : Exit Sub
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Cidade Cobrança."
                 Application.DoEvents()
 
@@ -401,6 +402,7 @@ Partial Public Class frm_Clientes
 
             ' Only numeric text reaches the query below, where it is placed into the SQL as is.
             If IsNumeric(txt_Tipo.Text) Then
+                If Trim(txt_Tipo.Text) Like "*[!0-9]*" Then Provider_Erro(frm_Principal.ErrorProvider, txt_Tipo, "Nenhum Registro com este Código.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft) : e.Cancel = True : Exit Sub
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tipo Cliente."
                 Application.DoEvents()
 
@@ -485,6 +487,7 @@ Partial Public Class frm_Clientes
 
             ' Only numeric text reaches the query below, where it is placed into the SQL as is.
             If IsNumeric(txt_Classificacao.Text) Then
+                If Trim(txt_Classificacao.Text) Like "*[!0-9]*" Then Provider_Erro(frm_Principal.ErrorProvider, txt_Classificacao, "Nenhum Registro com este Código.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft) : e.Cancel = True : Exit Sub
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Classificação."
                 Application.DoEvents()
 

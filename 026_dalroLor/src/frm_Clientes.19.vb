@@ -34,6 +34,7 @@ Partial Public Class frm_Clientes
             ' IsNumeric is False for empty text, so clearing the field empties the city label and
             ' removes the error without a query.
             If IsNumeric(txt_Cidade_Trabalho_Conjuge.Text) Then
+                If Trim(txt_Cidade_Trabalho_Conjuge.Text) Like "*[!0-9]*" Then Call Provider_Erro(frm_Principal.ErrorProvider, txt_Cidade_Trabalho_Conjuge, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft) : e.Cancel = True : Exit Sub
 
                 ' The status text is set and DoEvents runs before the query, so the message is
                 ' painted while the lookup blocks the UI thread.

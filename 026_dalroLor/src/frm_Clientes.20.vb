@@ -110,6 +110,7 @@ Partial Public Class frm_Clientes
             ' and error icon keep their previous state.
             If txt_Vendedor_Indicador_Venda.Text = txt_DescCampo Then Exit Sub
             If IsNumeric(txt_Vendedor_Indicador_Venda.Text) Then
+                If Trim(txt_Vendedor_Indicador_Venda.Text) Like "*[!0-9]*" Then Provider_Erro(frm_Principal.ErrorProvider, txt_Vendedor_Indicador_Venda, "Nenhum Registro com este Código.", MiddleLeft) : e.Cancel = True : Exit Sub
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Vendedor."
                 ' Lets the status bar text repaint before the query blocks the UI thread.
                 System.Windows.Forms.Application.DoEvents()
@@ -283,6 +284,7 @@ Partial Public Class frm_Clientes
         Try
             If txt_Convenio.Text = txt_DescCampo Then Exit Sub
             If IsNumeric(txt_Convenio.Text) Then
+                If Trim(txt_Convenio.Text) Like "*[!0-9]*" Then Provider_Erro(frm_Principal.ErrorProvider, txt_Convenio, "Nenhuma Registro com este Código.", MiddleLeft) : e.Cancel = True : Exit Sub
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Moeda."
                 System.Windows.Forms.Application.DoEvents()
                 Tb_Habilidades = New Recordset
@@ -396,6 +398,7 @@ Partial Public Class frm_Clientes
         Try
             If txt_Empresa_Convenio.Text = txt_DescCampo Then Exit Sub
             If IsNumeric(txt_Empresa_Convenio.Text) Then
+                If Trim(txt_Empresa_Convenio.Text) Like "*[!0-9]*" Then Provider_Erro(frm_Principal.ErrorProvider, txt_Empresa_Convenio, "Nenhum Fornecedor com este Código", MiddleLeft) : e.Cancel = True : Exit Sub
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Empresa Convênio."
                 System.Windows.Forms.Application.DoEvents()
                 Tb_Habilidades = New Recordset

@@ -219,6 +219,7 @@ Partial Public Class frm_Clientes_Configuracao_Financeira
                 Exit Sub
             End If
             If IsNumeric(txt_Vendedor.Text) = True Then
+                If Trim(txt_Vendedor.Text) Like "*[!0-9]*" Then Provider_Erro(frm_Principal.ErrorProvider, txt_Vendedor, "Nenhum Vendedor com este Código.", ErrorIconAlignment.MiddleLeft) : e.Cancel = True : Exit Sub
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Vendedor."
                 Application.DoEvents()
                 Dim NomeVendedor As New ADODB.Recordset
@@ -290,6 +291,7 @@ Partial Public Class frm_Clientes_Configuracao_Financeira
                 Exit Sub
             End If
             If IsNumeric(txt_Forma_Pagamento.Text) = True Then
+                If Trim(txt_Forma_Pagamento.Text) Like "*[!0-9]*" Then Provider_Erro(frm_Principal.ErrorProvider, txt_Forma_Pagamento, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft) : e.Cancel = True : Exit Sub
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Forma de Pagamento."
                 Application.DoEvents()
                 Dim NomeFormaPagamento As New ADODB.Recordset
@@ -362,6 +364,7 @@ Partial Public Class frm_Clientes_Configuracao_Financeira
                 Exit Sub
             End If
             If IsNumeric(txt_Carteira.Text) = True Then
+                If Trim(txt_Carteira.Text) Like "*[!0-9]*" Then Provider_Erro(frm_Principal.ErrorProvider, txt_Carteira, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft) : e.Cancel = True : Exit Sub
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Carteira."
                 Application.DoEvents()
                 Dim NomeCarteira As New ADODB.Recordset

@@ -16,6 +16,7 @@ Partial Public Class frm_Clientes_Configuracao_Financeira
             ' Empty or non-numeric text goes to the Else branch, which clears the label and the
             ' error so the field is accepted.
             If IsNumeric(txt_Tabela_Preco.Text) Then
+                If Trim(txt_Tabela_Preco.Text) Like "*[!0-9]*" Then Provider_Erro(frm_Principal.ErrorProvider, txt_Tabela_Preco, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft) : e.Cancel = True : Exit Sub
 
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela de Preço."
                 ' DoEvents lets the status bar repaint before the query blocks the UI thread.
@@ -98,6 +99,7 @@ Partial Public Class frm_Clientes_Configuracao_Financeira
             If txt_Transportador.Text = Txt_DescCampo Then Exit Sub
 
             If IsNumeric(txt_Transportador.Text) Then
+                If Trim(txt_Transportador.Text) Like "*[!0-9]*" Then Provider_Erro(frm_Principal.ErrorProvider, txt_Transportador, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft) : e.Cancel = True : Exit Sub
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Transportador."
                 Application.DoEvents()
 
@@ -184,6 +186,7 @@ Partial Public Class frm_Clientes_Configuracao_Financeira
             If txt_Frete.Text = Txt_DescCampo Then Exit Sub
 
             If IsNumeric(txt_Frete.Text) Then
+                If Trim(txt_Frete.Text) Like "*[!0-9]*" Then Provider_Erro(frm_Principal.ErrorProvider, txt_Frete, "Nenhum Registro com este Código", ErrorIconAlignment.MiddleLeft) : e.Cancel = True : Exit Sub
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Frete."
                 Application.DoEvents()
 
@@ -245,6 +248,7 @@ Partial Public Class frm_Clientes_Configuracao_Financeira
             If txt_Moeda.Text = Txt_DescCampo Then Exit Sub
 
             If IsNumeric(txt_Moeda.Text) Then
+                If Trim(txt_Moeda.Text) Like "*[!0-9]*" Then Provider_Erro(frm_Principal.ErrorProvider, txt_Moeda, "Nenhum Registro com este Código", ErrorIconAlignment.MiddleLeft) : e.Cancel = True : Exit Sub
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Moeda."
                 Application.DoEvents()
 
