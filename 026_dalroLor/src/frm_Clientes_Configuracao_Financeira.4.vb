@@ -130,13 +130,15 @@ Partial Public Class frm_Clientes_Configuracao_Financeira
 
                         Sql = "SELECT DS_ENTIDADE FROM DBO.TBL_ENTIDADES WHERE (CD_ENTIDADE = " & txt_Transportador.Text & ")"
 
-                        Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, 0, TbTransportador, Sql)
+                        Try
+                            Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, 0, TbTransportador, Sql)
 
-                        Sql = String.Empty
+                            Sql = String.Empty
 
-                        lbl_Transportador.Text = .Fields("DS_ENTIDADE").Value
-
-                        .Close()
+                            If Not .EOF AndAlso Not IsDBNull(.Fields("DS_ENTIDADE").Value) Then lbl_Transportador.Text = .Fields("DS_ENTIDADE").Value
+                        Finally
+                            Fechar_Recordset(TbTransportador)
+                        End Try
 
                         TbTransportador = Nothing
                     End With
