@@ -331,7 +331,7 @@ Partial Module Procedures
                         Valor_Regra_Calculo_Markup_Minimo = CDbl("0")
                     End If
 
-                    If .State <> 0 Then .Close()
+                    Fechar_Recordset(Rst_Parametrosx)
 
                     If IsNumeric(Casas_Arredondamento) Then Valor_Regra_Calculo_Markup = Arredonda_Valor(Valor_Regra_Calculo_Markup, CInt(Casas_Arredondamento))
                     If IsNumeric(Casas_Arredondamento) Then Valor_Regra_Calculo_Markup_Minimo = Arredonda_Valor(Valor_Regra_Calculo_Markup_Minimo, CInt(Casas_Arredondamento))

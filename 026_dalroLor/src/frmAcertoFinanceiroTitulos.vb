@@ -305,7 +305,8 @@ Public Class frmAcertoFinanceiroTitulos
             ' The percentage is always derived from the value, because only VL_DESCONTO is stored.
             ' Example: 25,00 on a saldo of 250,00 gives 10,00%. With a zero saldo the percentage
             ' is zero.
-            _porcentagemDesconto = If(Funcoes.ToDouble(ed_valorSaldo.Text, 0) = 0, 0, _valorDesconto * 100 / Funcoes.ToDouble(ed_valorSaldo.Text, 0))
+            Dim valorSaldo As Double = Funcoes.ToDouble(ed_valorSaldo.Text, 0)
+            _porcentagemDesconto = If(valorSaldo = 0, 0, _valorDesconto * 100 / valorSaldo)
             txtPercentualDesconto.Text = Format(_porcentagemDesconto, "Standard")
 
         End If

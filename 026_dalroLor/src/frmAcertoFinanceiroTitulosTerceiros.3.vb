@@ -215,7 +215,8 @@ Partial Public Class frmAcertoFinanceiroTitulosTerceiros
                 ' 12. A one-character entry makes Substring throw, and non-digit text
                 ' makes the Double conversion throw. Both are caught below and reported through
                 ' Trata_Erros.
-                If CType(Me.txt_DtCompetencia.Text.Substring(0, 2), Double) > 12 OrElse CType(Me.txt_DtCompetencia.Text.Substring(0, 2), Double) < 1 Then
+                Dim Mes As Double = CType(Me.txt_DtCompetencia.Text.Substring(0, 2), Double)
+                If Mes > 12 OrElse Mes < 1 Then
                     Provider_Erro(frm_Principal.ErrorProvider, txt_DtCompetencia, "Mês inválido", ErrorIconAlignment.MiddleLeft)
                 ElseIf txt_DtCompetencia.Text.Length = 4 Then
                     ' A four-digit entry is read as MMYY and the century is always taken as 20.

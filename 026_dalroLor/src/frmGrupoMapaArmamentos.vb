@@ -385,7 +385,7 @@ Public Class frmGrupoMapaArmamentos
 			ChamarFormularioPesquisa()
 			' ChamarFormularioPesquisa sets Codigo_Pesquisado to 0 before the dialog, so if the
 			' dialog closes without setting it, nothing is looked up.
-			If CStr(Codigo_Pesquisado) <> "0" Then Localizar(Codigo_Pesquisado)
+			If Codigo_Pesquisado <> 0 Then Localizar(Codigo_Pesquisado)
 		End If
 	End Sub
 

@@ -133,8 +133,8 @@ Public Class frmManutencaoTabelasContabeis
     Private Sub btnExecutar_Click(sender As Object, e As EventArgs) Handles btnExecutar.Click
         Try
             ' Nothing runs without rows or exactly one new table code.
-            If dgvDetalhamento.RowCount <= 0 OrElse String.IsNullOrEmpty(FormatarListaCodigos(txtNovaTabelaContabil.Text)) OrElse
-                FormatarListaCodigos(txtNovaTabelaContabil.Text).Contains(",") Then
+            Dim Nova_Tabela_Contabil As String = FormatarListaCodigos(txtNovaTabelaContabil.Text)
+            If dgvDetalhamento.RowCount <= 0 OrElse String.IsNullOrEmpty(Nova_Tabela_Contabil) OrElse Nova_Tabela_Contabil.Contains(",") Then
                 Exit Sub
             End If
             Dim i As Integer

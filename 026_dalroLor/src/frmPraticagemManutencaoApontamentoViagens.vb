@@ -358,10 +358,8 @@ Public Class frmPraticagemManutencaoApontamentoViagens
                             txtOrdem.Enabled = True
                             txtObservacao.Enabled = True
                             frm_Principal.ErrorProvider.Clear()
-                            Loading_Fim(False)
-                        Else
-                            Loading_Fim(False)
                         End If
+                        Loading_Fim(False)
                     Case 3 '-> Localizar.
                         FuncoesPraticagem.DesabilitarControles(pnlOrdem.Controls, False)
                         btnCancelar.Enabled = False

@@ -377,7 +377,7 @@ Public Class frmPraticagemTipoNavio
 
         If _gravado Then
             ChamarFormularioPesquisa()
-            If Val(Codigo_Pesquisado) <> 0 Then Localizar(Codigo_Pesquisado)
+            If Codigo_Pesquisado <> 0 Then Localizar(Codigo_Pesquisado)
         End If
     End Sub
 

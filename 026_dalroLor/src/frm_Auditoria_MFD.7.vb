@@ -501,13 +501,9 @@ Partial Public Class frm_Auditoria_MFD
                                     .Close()
                                 End With
 
-                                ' Closed here when the view returned a row, otherwise in the Else.
-                                Rst_Carteira.Close()
-                                Rst_Carteira = Nothing
-                            Else
-                                Rst_Carteira.Close()
-                                Rst_Carteira = Nothing
                             End If
+                            Rst_Carteira.Close()
+                            Rst_Carteira = Nothing
                         End With
 
                         ' Runs only when a title was written; Cd_Lancamento_Contas_Receber is 0

@@ -393,9 +393,6 @@ Partial Public Class frm_Busca_Orcamentos_Pendentes
                             Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rst_Agrupar, SQL)
                             SQL = String.Empty
                             If .RecordCount Then
-                                ' Counts rows from 1; the delete below removes the current row by
-                                ' its CD_ITEM.
-                                Dim Cd_Item_Referencia As Long = 1
                                 While .EOF <> True
 
                                     If Material_Referencia <> 0 And Material_Referencia = .Fields.Item("CD_MATERIAL").Value Then
@@ -423,7 +420,6 @@ Partial Public Class frm_Busca_Orcamentos_Pendentes
                                     End If
 
                                     Material_Referencia = .Fields.Item("CD_MATERIAL").Value
-                                    Cd_Item_Referencia = Cd_Item_Referencia + 1
                                     .MoveNext()
                                 End While
                             End If

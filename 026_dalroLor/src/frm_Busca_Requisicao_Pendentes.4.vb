@@ -431,7 +431,6 @@ Partial Public Class frm_Busca_Requisicao_Pendentes
 
                         Dim Rst_Itens_SEL As New ADODB.Recordset
                         Dim Cd_Material_SEL As Long = 0
-                        Dim ii_Item As Long
 
                         With Rst_Itens_SEL
                             .ActiveConnection = CnBanco
@@ -450,8 +449,6 @@ Partial Public Class frm_Busca_Requisicao_Pendentes
                             x_SQL = String.Empty
 
                             If .RecordCount <> 0 Then
-
-                                ii_Item = 1
 
                                 While .EOF = False
 
@@ -490,7 +487,6 @@ Partial Public Class frm_Busca_Requisicao_Pendentes
 
                                     Cd_Material_SEL = CLng(.Fields("CD_MATERIAL").Value)
 
-                                    ii_Item = ii_Item + 1
                                     .MoveNext()
 
                                 End While

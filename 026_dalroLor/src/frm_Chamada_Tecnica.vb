@@ -181,10 +181,9 @@ Public Class frm_Chamada_Tecnica
             frm_Relatorio.WindowState = System.Windows.Forms.FormWindowState.Maximized
             frm_Relatorio.Show()
             X_Exibido = True
-            Dim Rp_Exibido As ReportDocument = Rp_Relatorio
             AddHandler frm_Relatorio.Disposed, Sub(s, a)
-                                                   Rp_Exibido.Close()
-                                                   Rp_Exibido.Dispose()
+                                                   Rp_Relatorio.Close()
+                                                   Rp_Relatorio.Dispose()
                                                End Sub
             If File.Exists(My.Application.Info.DirectoryPath & "\RelatoriosPDF\Relatorio_" & Sessao_ID & ".pdf") Then
                 File.Delete(My.Application.Info.DirectoryPath & "\RelatoriosPDF\Relatorio_" & Sessao_ID & ".pdf")
@@ -198,8 +197,8 @@ Public Class frm_Chamada_Tecnica
             If Not X_Exibido Then
                 Rp_Relatorio.Close()
                 Rp_Relatorio.Dispose()
+                Rp_Relatorio = Nothing
             End If
-            Rp_Relatorio = Nothing
         End Try
     End Sub
 

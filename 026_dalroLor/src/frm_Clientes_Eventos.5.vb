@@ -68,7 +68,7 @@ Partial Public Class frm_Clientes_Eventos
                     End If
                 End If
 
-                If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
+                Fechar_Recordset(rsDados)
                 rsDados = Nothing
             End With
 

@@ -101,7 +101,7 @@ Partial Public Class frm_Clientes_Eventos
                     End If
                 End With
             End With
-            If TbEntidade.State = 1 Then TbEntidade.Close()
+            Fechar_Recordset(TbEntidade)
             TbEntidade = Nothing
 
             'Parte 2

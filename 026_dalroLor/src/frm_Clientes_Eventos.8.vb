@@ -205,7 +205,7 @@ Partial Public Class frm_Clientes_Eventos
                 End If
 
                 Finally
-                    If Rst.State <> ObjectStateEnum.adStateClosed Then Rst.Close()
+                    Fechar_Recordset(Rst)
                 End Try
                 Rst = Nothing
 
