@@ -57,6 +57,7 @@ Partial Public Class frm_Compras_Cotacao
             If MsgBox("Confirma Copiar Registro Atual?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.No Then Exit Sub
             frm_Principal.st_Status.Text = "Aguarde... Copiando Registro."
             System.Windows.Forms.Application.DoEvents()
+            If Not Transacao_Iniciar(Me) Then Exit Sub
             Call ConexaoBd.CnBanco.Execute("INSERT INTO DBO.TBL_COMPRAS_COTACAO (CD_EMPRESA, CD_FILIAL, CD_FORNECEDOR, CD_STATUS, CD_USUARIO," _
                                                       & "             CD_USUARIOAT,       DS_COMPRADOR, DS_CABECALHO, DS_SOLICITACAO, DT_CADASTRO, DT_ATUALIZACAO," _
                                                       & " DS_OBS, CD_FORMA_PAGAMENTO, CD_CARTEIRA, CD_FRETE, CD_PRAZO_ENTREGA, VL_FRETE, DS_IMPOSTOS," _
@@ -89,10 +90,15 @@ Partial Public Class frm_Compras_Cotacao
                                              &       " VL_FRETEAP_ICMS, AL_ICMS_SUBST, VL_BASE_ICMS_SUBST, CD_CENTRO_CUSTO, CD_CONTA_GERENCIAL" _
                                              & " FROM DBO.TBL_COMPRAS_COTACAO_ITENS" _
                                              & " WHERE (CD_COTACAO = " & lbl_Cod.Text & ")")
+            If Not Transacao_Finalizar(Me) Then Exit Sub
             Call MsgBox("Cópia Efetuada com Sucesso!", MsgBoxStyle.Information, My.Application.Info.Title)
             Call Localizar()
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As System.Exception
+            Try
+                Call Transacao_Cancelar(Me)
+            Catch
+            End Try
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
