@@ -6,6 +6,8 @@ Partial Public Class frm_Compras_Cotacao
 
     Private Sub Gerar_Ordem_Compra()
 
+        Dim bTransacao As Boolean = False
+
         Try
 
             Call CarregarConfiguracoesCompras()
@@ -166,6 +168,9 @@ Partial Public Class frm_Compras_Cotacao
             frm_Principal.st_Status.Text = "Aguarde... Gerando Dados Ordem de Compra."
             Application.DoEvents()
 
+            If Not Transacao_Iniciar(Me) Then Exit Sub
+            bTransacao = True
+
             ' The column list and the SELECT list match by position, so both must change together.
             ' The supplier goes into CD_ENTIDADE, the requester into DS_SOLICITANTE, and origin 23
             ' and status 1 are fixed.
@@ -219,6 +224,8 @@ Partial Public Class frm_Compras_Cotacao
                     Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbEstoque_Sub, sDoc)
 
                     sDoc = String.Empty
+
+                    Try
 
                     ' RecordCount is reliable here because the cursor is client-side. A
                     ' server-side cursor can report -1 and would skip the loop.
@@ -400,7 +407,11 @@ Partial Public Class frm_Compras_Cotacao
 
                     End If ' If .RecordCount > 0 Then
 
-                    .Close()
+                    Finally
+
+                        Call Fechar_Recordset(TbEstoque_Sub)
+
+                    End Try
 
                 End With ' With TbEstoque_Sub
 
@@ -414,6 +425,12 @@ Partial Public Class frm_Compras_Cotacao
             ' The per-item recalculation runs before the freight and other charges are added, so
             ' totals are recalculated again here to include them.
             ConexaoBd.CnBanco.Execute("SP_TOTAL_COMPRAS_ORDEM_COMPRA " & sCod)
+
+            If Not Transacao_Finalizar(Me) Then
+                Call Transacao_Cancelar(Me)
+                Exit Sub
+            End If
+            bTransacao = False
 
             MsgBox("ORDEM DE COMPRA GERADA COM SUCESSO!", MsgBoxStyle.Information, My.Application.Info.Title)
             ' The quotation is reloaded first to show its new status. Codigo_Pesquisado is then
@@ -443,8 +460,9 @@ Partial Public Class frm_Compras_Cotacao
 
         Catch ex As Exception
 
-            ' Any failure ends the run here. Rows already written by earlier steps are not removed
-            ' in this method.
+            ' Any failure ends the run here. Order rows written since the header insert are rolled
+            ' back; staging rows are not removed in this method.
+            If bTransacao = True Then Call Transacao_Cancelar(Me)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 
         End Try
