@@ -132,6 +132,7 @@ Partial Public Class frm_Compras_Cotacao_Itens
                             lbl_Conta_Gerencial.Text = ""
                             txt_Conta_Gerencial.Text = ""
 
+                            .Close()
                             Exit Sub
 
                         End If
@@ -276,6 +277,7 @@ Partial Public Class frm_Compras_Cotacao_Itens
                             lbl_Centro_Custo.Text = ""
                             txt_Centro_Custo.Text = ""
 
+                            .Close()
                             Exit Sub
                         End If
 
@@ -512,6 +514,8 @@ Partial Public Class frm_Compras_Cotacao_Itens
             Else
                 Procedures.Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
             End If
+        Finally
+            caixaSelecionarArquivos.Dispose()
         End Try
 
     End Sub
