@@ -190,7 +190,8 @@ Partial Public Class frm_Compras_Cotacao_Multipla
                     Dt_Pesquisa = "SELECT * " &
                                    "FROM DBO.TMP_COMPRAS_COTACAO_MULTIPLA " &
                                    "WHERE X_GERAR_FORNECEDOR = 1 " &
-                                   "AND X_ATUALIZAR = 1 AND CD_USUARIO = " & Variaveis.Codigo_Usuario
+                                   "AND X_ATUALIZAR = 1 AND CD_USUARIO = " & Variaveis.Codigo_Usuario & " " &
+                                   "ORDER BY CD_FORNECEDOR"
                 Else
                     ' This grouped query has no CD_FORNECEDOR column, so the single-supplier
                     ' branches take the supplier from txt_Fornecedor instead of the recordset.
@@ -227,7 +228,7 @@ Partial Public Class frm_Compras_Cotacao_Multipla
 
                 'Gera Cotação - Cabeçalho
                 Dim Codigo_Cotacao As String = ""
-                ' An upper bound of 999 gives 1000 slots, one per item written in this run.
+                ' An upper bound of 999 gives 1000 slots, one per header written in this run.
                 Dim Cod_Cotacao(999) As String
                 Dim Cont As Long = 0
 
@@ -339,14 +340,13 @@ Partial Public Class frm_Compras_Cotacao_Multipla
                     ' code as CD_COTACAO.
                     If String.IsNullOrEmpty(Codigo_Cotacao) Then
                         Codigo_Cotacao = Funcoes.Busca_Identity("TBL_COMPRAS_COTACAO")
+
+                        ' Cont advances once per header, so each code is stored once. Unfilled
+                        ' slots stay Nothing and are skipped by the IsNumeric test when mailing.
+                        Cod_Cotacao(Cont) = Codigo_Cotacao
+
+                        Cont = Cont + 1
                     End If
-
-                    ' Cont advances once per item, not per header, so a code is stored once for
-                    ' every item written under it. Unfilled slots stay Nothing and are skipped by
-                    ' the IsNumeric test when mailing.
-                    Cod_Cotacao(Cont) = Codigo_Cotacao
-
-                    Cont = Cont + 1
 
                     If Not IsNumeric(txt_Fornecedor.Text) Then
                         Cd_Fornecedor_Aux = Rst_Dados.Fields("CD_FORNECEDOR").Value
