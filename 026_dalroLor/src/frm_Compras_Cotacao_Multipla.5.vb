@@ -54,10 +54,10 @@ Partial Public Class frm_Compras_Cotacao_Multipla
             If Not ds.Tables.Count <= 0 Then
                 If ds.Tables(0).Rows.Count > 0 Then
                     ' The flag comes from the column's text, so "True", "False", "1" and "0" all
-                    ' convert. A null column becomes an empty string, which CBool cannot convert.
-                    ' The Catch then skips every remaining load step, including the temporary-row
-                    ' delete and the e-mail service.
-                    X_Gravar_Enviar_Email = CBool(ds.Tables(0).Rows(0)("X_GRAVAR_EMAIL_COTACAO_MULTIPLA").ToString)
+                    ' convert. A null column leaves the flag at its default, like a missing row.
+                    If Not IsDBNull(ds.Tables(0).Rows(0)("X_GRAVAR_EMAIL_COTACAO_MULTIPLA")) Then
+                        X_Gravar_Enviar_Email = CBool(ds.Tables(0).Rows(0)("X_GRAVAR_EMAIL_COTACAO_MULTIPLA").ToString)
+                    End If
                 End If
             End If
 
