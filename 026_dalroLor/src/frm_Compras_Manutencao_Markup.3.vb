@@ -56,6 +56,7 @@ Partial Public Class frm_Compras_Manutencao_Markup
                             "WHERE (C.NR_DOCUMENTO = " & txt_NotaFiscal.Text & ") " & $"{If(Not String.IsNullOrEmpty(x_ListaCdEntrada), x_ListaCdEntrada, "")}")
 
             Dim Rst_ItemMarkup As New ADODB.Recordset
+            Try
             With Rst_ItemMarkup
                 .ActiveConnection = CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -89,6 +90,9 @@ Partial Public Class frm_Compras_Manutencao_Markup
                     End While
                 End If
             End With
+            Finally
+                Call Fechar_Recordset(Rst_ItemMarkup)
+            End Try
 
             Rst_ItemMarkup = Nothing
 
