@@ -85,9 +85,9 @@ Partial Public Class frm_Compras_Manutencao_Markup
             For exibe_dados As Long = 0 To cd_produtos.Length - 1
               cd_produto = cd_produtos(exibe_dados)
 
-              If Trim(cd_produto) <> "" Then
+              Dim st_Tabela_preco As String = "0"
 
-                Dim st_Tabela_preco As String
+              If Trim(cd_produto) <> "" Then
 
                 st_Tabela_preco = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name,
                                                      Me.Name,
@@ -96,14 +96,14 @@ Partial Public Class frm_Compras_Manutencao_Markup
                                                      "CD_MATERIAL = " & cd_produto,
                                                      "", "")
 
-                If Trim(st_Tabela_preco) <> "" Then
-                  If st_ds_produtos = "" Then
-                    st_ds_produtos = st_Tabela_preco
-                  Else
-                    st_ds_produtos = st_ds_produtos & ";" & st_Tabela_preco
-                  End If
-                End If
+                If Trim(st_Tabela_preco) = "" Then st_Tabela_preco = "0"
 
+              End If
+
+              If exibe_dados = 0 Then
+                st_ds_produtos = st_Tabela_preco
+              Else
+                st_ds_produtos = st_ds_produtos & ";" & st_Tabela_preco
               End If
 
             Next
@@ -453,6 +453,8 @@ Partial Public Class frm_Compras_Manutencao_Markup
 
                     If st_porcentagem_lucro_minimo > 0 Then
                       dbl_vl_minimo_venda = CDbl(st_vl_markup) * (st_porcentagem_lucro_minimo / 100)
+                    Else
+                      dbl_vl_minimo_venda = 0
                     End If
                   End If
                 Else
@@ -600,7 +602,10 @@ Partial Public Class frm_Compras_Manutencao_Markup
             If MsgBox("Markup Configurado para Atualizar Tabelas de Preço!" & vbNewLine &
                       "Confirma Atualizar Tabelas de Preço?",
                       vbQuestion + vbYesNo + vbDefaultButton2,
-                      My.Application.Info.Title) = vbNo Then Exit Sub
+                      My.Application.Info.Title) = vbNo Then
+              dgv_Pesquisa.Rows(I).Selected = False
+              Continue For
+            End If
 
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela de Preços."
             Application.DoEvents()
@@ -702,7 +707,7 @@ Partial Public Class frm_Compras_Manutencao_Markup
                 .ActiveConnection = CnBanco
                 .CursorLocation = 3
 
-                st_SQL = "SELECT CD_ID, VL_UNITARIO, CD_FORMA_PAGAMENTO, PR_TABELA_PRECO_MARKUP FROM DBO.SEL_TABELA_PRECOS_ITENS WHERE (CD_MATERIAL = " & dgv_Pesquisa.Rows(I).Cells("CD_MATERIAIS").Value & ")" & " AND (CD_EMPRESA = " & Codigo_Empresa & ") " & "AND (CD_FILIAL = " & Codigo_Filial & ")"
+                st_SQL = "SELECT CD_ID, VL_UNITARIO, CD_FORMA_PAGAMENTO, PR_TABELA_PRECO_MARKUP FROM DBO.SEL_TABELA_PRECOS_ITENS WHERE (CD_MATERIAL = " & dgv_Pesquisa.Rows(I).Cells("CD_MATERIAL").Value & ")" & " AND (CD_EMPRESA = " & Codigo_Empresa & ") " & "AND (CD_FILIAL = " & Codigo_Filial & ")"
 
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rs_tabela, st_SQL)
 
