@@ -167,8 +167,8 @@ Partial Public Class frm_Compras_Manutencao_Markup
                 If .RecordCount > 0 Then
 
                     ''Carrega Fixo Total
-                    Pr_Pis_Venda = .Fields("AL_PIS").Value
-                    Pr_Cofins_Venda = .Fields("AL_COFINS").Value
+                    If Not IsDBNull(.Fields("AL_PIS").Value) Then Pr_Pis_Venda = .Fields("AL_PIS").Value
+                    If Not IsDBNull(.Fields("AL_COFINS").Value) Then Pr_Cofins_Venda = .Fields("AL_COFINS").Value
 
                 End If
                 Call .Close() : Rs_Itens = Nothing
@@ -231,12 +231,12 @@ Partial Public Class frm_Compras_Manutencao_Markup
                 If .RecordCount > 0 Then
 
                     '' Carregar Indice Lucro Estimado
-                    If CDbl(.Fields("NR_LUCRO_ESTIMADO").Value) > 0 Then
+                    If Not IsDBNull(.Fields("NR_LUCRO_ESTIMADO").Value) AndAlso CDbl(.Fields("NR_LUCRO_ESTIMADO").Value) > 0 Then
                         ''Carrega Pr_Lucro_Estimado
                         Pr_Lucro_Estimado = .Fields("NR_LUCRO_ESTIMADO").Value
                         Dim Pr_Mim As String = .Fields("NR_LUCRO_MINIMO_ESTIMADO").Value
                         '' Carrega Indice Lucro Estimado Subgrupo.
-                    ElseIf CDbl(.Fields("NR_LUCRO_ESTIMADO_SUBGRUPO").Value) > 0 Then
+                    ElseIf Not IsDBNull(.Fields("NR_LUCRO_ESTIMADO_SUBGRUPO").Value) AndAlso CDbl(.Fields("NR_LUCRO_ESTIMADO_SUBGRUPO").Value) > 0 Then
                         ''Carrega Pr_Lucro_Estimado
                         Pr_Lucro_Estimado = .Fields("NR_LUCRO_ESTIMADO_SUBGRUPO").Value
                         Dim Pr_Mim As String = .Fields("NR_LUCRO_MINIMO_ESTIMADO_SUBGRUPO").Value
@@ -280,11 +280,10 @@ Partial Public Class frm_Compras_Manutencao_Markup
             ' The ICMS, PIS, COFINS, fixed-expense and profit values gathered earlier are used
             ' only by the legacy placeholders in the Else branch.
             If Not Trim(Ds_Regra_Markup) = "" Then
-                ' Commas become dots only at this point, so this covers the rule text and the cost
-                ' inserted just before it. The values inserted below go in exactly as the
-                ' recordset returns them. With a pt-BR cost such as "12,5", the formula gets
-                ' "12.5".
-                Ds_Regra_Valor = Replace(Replace(Ds_Regra_Valor, "@VL_CUSTO_MEDIO", Vl_Custo), ",", ".")
+                ' Commas become dots after all values are inserted, so this covers the rule text,
+                ' the cost inserted here and the values inserted below. With a pt-BR cost such
+                ' as "12,5", the formula gets "12.5".
+                Ds_Regra_Valor = Replace(Ds_Regra_Valor, "@VL_CUSTO_MEDIO", Vl_Custo)
 
                 frm_Principal.st_Status.Text = "Aguarde... Calculando Regra Markup."
                 Application.DoEvents()
@@ -339,7 +338,10 @@ Partial Public Class frm_Compras_Manutencao_Markup
                         Ds_Regra_Valor = Replace(Ds_Regra_Valor, "@AL_IPI", .Fields("AL_IPI").Value)
                         Ds_Regra_Valor = Replace(Ds_Regra_Valor, "@NR_PERCENTUAL_RED_ICMS", .Fields("NR_PERCENTUAL_RED_ICMS").Value)
                     End If
+                    Call .Close() : Rs_Calcula_Markup = Nothing
                 End With
+
+                Ds_Regra_Valor = Replace(Ds_Regra_Valor, ",", ".")
 
             Else
                 ' Legacy placeholder names are replaced with the strings gathered above. There is
