@@ -80,9 +80,10 @@ Public Class frm_Compras_Markup_Vincular_Produtos_Semelhantes
             If Ds_Configuracoes_Padrao_Sistema.Tables.Count > 0 Then
                 If Ds_Configuracoes_Padrao_Sistema.Tables(0).Rows.Count > 0 Then
                     ' The setting is read as text and converted to Boolean. "True", "False" or a
-                    ' number convert, but a null gives "", which fails the conversion and skips
-                    ' Pesquisar below.
-                    X_Pesquisa_Cod_Identificacao_Vinculado = Ds_Configuracoes_Padrao_Sistema.Tables(0).Rows(0).Item("X_PESQUISA_CODIGO_IDENTIFICACAO_VINCULADOS").ToString
+                    ' number convert, and a null gives "", which leaves the setting False.
+                    If Ds_Configuracoes_Padrao_Sistema.Tables(0).Rows(0).Item("X_PESQUISA_CODIGO_IDENTIFICACAO_VINCULADOS").ToString <> "" Then
+                        X_Pesquisa_Cod_Identificacao_Vinculado = Ds_Configuracoes_Padrao_Sistema.Tables(0).Rows(0).Item("X_PESQUISA_CODIGO_IDENTIFICACAO_VINCULADOS").ToString
+                    End If
                 End If
             End If
 
