@@ -43,6 +43,7 @@ Partial Public Class frm_Compras_Ordem_Compra
                     Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst_Descricao, sSQL)
                     sSQL = ""
 
+                    Try
                     If .RecordCount = 0 Then
                         Provider_Erro(frm_Principal.ErrorProvider, txt_PrEntrega, "Nenhum Prazo de Entrega com este Código.", ErrorIconAlignment.MiddleLeft)
                         ' The code is numeric but has no row, so focus stays on the field until a
@@ -58,8 +59,9 @@ Partial Public Class frm_Compras_Ordem_Compra
                         txt_DtEntrega_Prevista.Text = Format(CDate(txt_DtEmissao.Text).AddDays(.Fields("NR_DIAS").Value), "dd/MM/yyyy")
                         Provider_Erro(frm_Principal.ErrorProvider, txt_PrEntrega, "", ErrorIconAlignment.MiddleLeft)
                     End If
-
-                    .Close()
+                    Finally
+                    Fechar_Recordset(Rst_Descricao)
+                    End Try
 
                 End With
 
