@@ -229,10 +229,11 @@ Partial Public Class frm_Compras_Ordem_Compra
 
                     If CDbl(TbCotacaoMoeda_Data.Fields("VL_COTACAO").Value) <= 0 Then
                         MsgBox("Valor da Última Cotação é Menor ou Igual a Zero!" & vbNewLine & "Atualização não pode ser Realizada", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, My.Application.Info.Title)
+                        .Close()
                         Exit Sub
                     End If
 
-                    If MsgBox(CorrigirMensagemConformeRamoAtividade("Confirma Atualizar o Valor da Cotação da Ordem de Compra?") & vbNewLine & "Data Última Cotação: " & Format(CDate(TbCotacaoMoeda_Data.Fields("DT_COTACAO").Value), "dd/MM/yyyy") & vbNewLine & "Valor Última Cotação: " & Format(CDbl(TbCotacaoMoeda_Data.Fields("VL_COTACAO").Value), "#,####0.0000"), MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.No Then : Exit Sub : End If
+                    If MsgBox(CorrigirMensagemConformeRamoAtividade("Confirma Atualizar o Valor da Cotação da Ordem de Compra?") & vbNewLine & "Data Última Cotação: " & Format(CDate(TbCotacaoMoeda_Data.Fields("DT_COTACAO").Value), "dd/MM/yyyy") & vbNewLine & "Valor Última Cotação: " & Format(CDbl(TbCotacaoMoeda_Data.Fields("VL_COTACAO").Value), "#,####0.0000"), MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.No Then : .Close() : Exit Sub : End If
                     X_Valor = TbCotacaoMoeda_Data.Fields("VL_COTACAO").Value
 
                     frm_Principal.st_Status.Text = CorrigirMensagemConformeRamoAtividade("Aguarde... Atualizando Cotação da Ordem de Compra.")
