@@ -20,7 +20,7 @@ Partial Public Class frm_Compras_Ordem_Compra
                 Exit Sub
             End If
 
-            Dim Projecao_Gerada As String = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "CD_ORDEM_COMPRA", "TBL_FINANCEIRO_PROJECOES", "CD_LANCAMENTO = " & lbl_Cod.Text, "", "")
+            Dim Projecao_Gerada As String = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "CD_LANCAMENTO", "TBL_FINANCEIRO_PROJECOES", "CD_ORDEM_COMPRA = " & lbl_Cod.Text, "", "")
             If IsNumeric(Projecao_Gerada) Then
                 MsgBox("Projeção já Gerada no Lançamento Nr: " & Projecao_Gerada, MsgBoxStyle.Exclamation, My.Application.Info.Title)
                 Exit Sub
@@ -90,9 +90,13 @@ Partial Public Class frm_Compras_Ordem_Compra
                     Else
                         Transacao_Cancelar(Me)
                         MsgBox(CorrigirMensagemConformeRamoAtividade("Parcelas Financeiras não Informadas na Ordem de Compra Atual!") & vbNewLine & "Projeção Financeira não Gerada.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                        .Close()
+                        Exit Sub
                     End If
+                    .Close()
                 End With
                 Rst_Parcelas = Nothing
+                Rst = Nothing
             End If
 
             If Not Transacao_Finalizar(Me) Then
