@@ -26,6 +26,7 @@ Partial Public Class frm_Compras_Ordem_Compra
 
                 ' The client-side cursor set on the recordset is what makes RecordCount an actual
                 ' row count here. This zero test depends on it.
+                Try
                 If Rst.RecordCount = 0 Then
                     Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Veiculo_Tres, "Nenhum Registro com este Código", ErrorIconAlignment.MiddleLeft)
                     ' Cancelling keeps focus in the box until it holds a known code, a non-numeric
@@ -36,7 +37,9 @@ Partial Public Class frm_Compras_Ordem_Compra
                     Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Veiculo_Tres, "", ErrorIconAlignment.MiddleLeft)
                 End If
 
-                Rst.Close()
+                Finally
+                    Fechar_Recordset(Rst)
+                End Try
                 Rst = Nothing
                 Exit Sub
             Else
@@ -112,6 +115,7 @@ Partial Public Class frm_Compras_Ordem_Compra
 
                 Txt = String.Empty
 
+                Try
                 If Rst.RecordCount = 0 Then
                     Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Motorista, "Nenhum Registro com este Código", ErrorIconAlignment.MiddleLeft)
                     ' Cancelling keeps focus here until the code matches an entity flagged as
@@ -127,7 +131,9 @@ Partial Public Class frm_Compras_Ordem_Compra
                     Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Motorista, "", ErrorIconAlignment.MiddleLeft)
                 End If
 
-                Rst.Close()
+                Finally
+                    Fechar_Recordset(Rst)
+                End Try
                 Rst = Nothing
                 Exit Sub
             Else
@@ -277,6 +283,7 @@ Partial Public Class frm_Compras_Ordem_Compra
 
                 ' Unlike txt_Conta_Contabil_Validating, no e.Cancel is available here. An unknown
                 ' code only shows the error icon, and the flags and label stay as they were.
+                Try
                 If Rst.RecordCount = 0 Then
                     Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Conta_Contabil, "Nenhum Registro com este Código", ErrorIconAlignment.MiddleLeft)
                 Else
@@ -288,7 +295,9 @@ Partial Public Class frm_Compras_Ordem_Compra
                     If Me.X_Obriga_OT = False Then Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Ordem_Trabalho, "", ErrorIconAlignment.MiddleLeft)
                 End If
 
-                Rst.Close()
+                Finally
+                    Fechar_Recordset(Rst)
+                End Try
                 Rst = Nothing
                 Exit Sub
             Else
@@ -360,6 +369,7 @@ Partial Public Class frm_Compras_Ordem_Compra
 
                 Txt = String.Empty
 
+                Try
                 If Rst.RecordCount = 0 Then
                     Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Conta_Contabil, "Nenhum Registro com este Código", ErrorIconAlignment.MiddleLeft)
                     e.Cancel = True
@@ -379,7 +389,9 @@ Partial Public Class frm_Compras_Ordem_Compra
                     If Me.X_Obriga_OT = False Then Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Ordem_Trabalho, "", ErrorIconAlignment.MiddleLeft)
                 End If
 
-                Rst.Close()
+                Finally
+                    Fechar_Recordset(Rst)
+                End Try
                 Rst = Nothing
             Else
                 ' Same reset as in the button handler: without a numeric account code, neither the
