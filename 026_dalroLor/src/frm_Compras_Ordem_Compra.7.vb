@@ -62,6 +62,7 @@ Partial Public Class frm_Compras_Ordem_Compra
             ' order also lands here.
             If TbOrdemCompra.RecordCount <= 0 Then
                 ' The same Controla_Botoes(4) call ends the successful load below.
+                Loading_Fim(False)
                 Controla_Botoes(4)
                 Exit Sub
             End If
