@@ -65,6 +65,9 @@ Partial Public Class frm_Compras_Ordem_Compra
             If IsNumeric(Me.ed_VlICMS.Text) = False Then Me.ed_VlICMS.Text = 0
             If IsNumeric(Me.ed_VlIPI.Text) = False Then Me.ed_VlIPI.Text = 0
             If IsNumeric(Me.ed_VlFunrural.Text) = False Then Me.ed_VlFunrural.Text = 0
+            If IsNumeric(Me.ed_VlBase_ICMS.Text) = False Then Me.ed_VlBase_ICMS.Text = 0
+            If IsNumeric(Me.ed_VlBase_ICMS_Subst.Text) = False Then Me.ed_VlBase_ICMS_Subst.Text = 0
+            If IsNumeric(Me.ed_VlICMS_Subst.Text) = False Then Me.ed_VlICMS_Subst.Text = 0
 
             If IsNumeric(Me.ed_VlProdutos.Text) = False Then Me.ed_VlProdutos.Text = 0
             If IsNumeric(Me.ed_VlTotal.Text) = False Then Me.ed_VlTotal.Text = 0
@@ -82,6 +85,9 @@ Partial Public Class frm_Compras_Ordem_Compra
             Me.ed_VlICMS.Text = Format(Me.ed_VlICMS.Text, "Standard")
             Me.ed_VlIPI.Text = Format(Me.ed_VlIPI.Text, "Standard")
             Me.ed_VlFunrural.Text = Format(Me.ed_VlFunrural.Text, "Standard")
+            Me.ed_VlBase_ICMS.Text = Format(Me.ed_VlBase_ICMS.Text, "Standard")
+            Me.ed_VlBase_ICMS_Subst.Text = Format(Me.ed_VlBase_ICMS_Subst.Text, "Standard")
+            Me.ed_VlICMS_Subst.Text = Format(Me.ed_VlICMS_Subst.Text, "Standard")
 
             Me.ed_VlProdutos.Text = Format(Me.ed_VlProdutos.Text, "Standard")
             Me.ed_VlTotal.Text = Format(Me.ed_VlTotal.Text, "Standard")
@@ -278,6 +284,7 @@ Partial Public Class frm_Compras_Ordem_Compra
                 Abrir_RecordSet(MethodInfo.GetCurrentMethod.Name, Me.Name, 0, tb, Sql)
                 Sql = String.Empty
 
+                Try
                 If .RecordCount > 0 Then
                     frm_Principal.st_Status.Text = "Aguarde... Calculando Impostos."
                     Application.DoEvents()
@@ -291,7 +298,9 @@ Partial Public Class frm_Compras_Ordem_Compra
                     End While
                 End If
 
-                .Close()
+                Finally
+                Fechar_Recordset(tb)
+                End Try
             End With
             tb = Nothing
 
