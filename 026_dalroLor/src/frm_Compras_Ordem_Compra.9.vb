@@ -6,6 +6,7 @@ Partial Public Class frm_Compras_Ordem_Compra
     Inherits System.Windows.Forms.Form
 
     Private Sub Get_Dados_Padrao_Fornecedor()
+        Dim TbFornecedores As ADODB.Recordset = Nothing
         Try
 
             ' The supplier code is joined into the SQL text, so only numeric text gets to the
@@ -16,7 +17,7 @@ Partial Public Class frm_Compras_Ordem_Compra
             frm_Principal.st_Status.Text = "Aguarde... Buscando Dados Padrão."
             ' DoEvents lets the status text repaint before the query blocks the UI thread.
             Application.DoEvents()
-            Dim TbFornecedores As New ADODB.Recordset
+            TbFornecedores = New ADODB.Recordset
             Dim SqlFornecedor As String = ""
 
             With TbFornecedores
@@ -95,6 +96,7 @@ Partial Public Class frm_Compras_Ordem_Compra
             TbFornecedores = Nothing
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+            Fechar_Recordset(TbFornecedores)
         End Try
     End Sub
     Private Sub Get_Cotacao_Moeda()
