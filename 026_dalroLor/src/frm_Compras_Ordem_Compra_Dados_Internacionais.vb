@@ -541,6 +541,7 @@ Public Class frm_Compras_Ordem_Compra_Dados_Internacionais
                 ' No row means the ID does not exist or belongs to another user this permission
                 ' hides. The form then goes to view mode with nothing loaded.
                 If .RecordCount <= 0 Then
+                    Call Loading_Principal(False)
                     Call Controla_Botoes(4)
 
                     Exit Sub
