@@ -31,6 +31,8 @@ Partial Public Class frm_Compras_Ordem_Compra_Itens
     ''' </summary>
     Private Sub txt_Produto_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
 
+        Dim RsBusca As ADODB.Recordset = Nothing
+
         Try
 
             ' An empty code shows the error but does not cancel, so focus can still leave the
@@ -51,7 +53,7 @@ Partial Public Class frm_Compras_Ordem_Compra_Itens
                 ' Lets the status text repaint before the query blocks the UI thread.
                 Application.DoEvents()
 
-                Dim RsBusca As New ADODB.Recordset
+                RsBusca = New ADODB.Recordset
                 Dim sSQL As String
 
                 With RsBusca
@@ -109,7 +111,7 @@ Partial Public Class frm_Compras_Ordem_Compra_Itens
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Produto, "", ErrorIconAlignment.MiddleLeft)
 
                         If ed_Item.Text <> "" Then
-                            txt_AliquotaFunrural.Text = .Fields("AL_FUNRURAL").Value
+                            txt_AliquotaFunrural.Text = CStr(RepositorioBaseEmpresarial.ObterInstancia.BuscarPorQuery(Of Decimal)(String.Format("SELECT AL_FUNRURAL FROM TBL_MATERIAIS WHERE CD_MATERIAL = {0}", Sql_Numero(txt_Produto.Text))))
                         Else
                             ' The rural-contribution rate depends on the supplier. An unformatted
                             ' document longer than 11 characters, such as a 14-digit one, takes
@@ -183,6 +185,7 @@ Partial Public Class frm_Compras_Ordem_Compra_Itens
 
         Catch Ex As Exception
             Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            Call Fechar_Recordset(RsBusca)
         End Try
 
     End Sub
