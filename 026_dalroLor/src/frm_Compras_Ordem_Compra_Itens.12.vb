@@ -45,6 +45,7 @@ Partial Public Class frm_Compras_Ordem_Compra_Itens
                             txt_Centro_Custo.Text = ""
                             Cd_Ultimo_CentroCusto = 0
                             Ds_Ultimo_CentroCusto = ""
+                            .Close()
                             Exit Sub
                         End If
                         lbl_Centro_Custo.Text = .Fields("DS_CENTRO_CUSTO").Value
@@ -447,6 +448,7 @@ Partial Public Class frm_Compras_Ordem_Compra_Itens
                             MsgBox("Não é Possível Selecionar Conta do Tipo Sintética!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                             lbl_Conta_Gerencial.Text = ""
                             txt_Conta_Gerencial.Text = ""
+                            .Close()
                             Exit Sub
                         End If
                         lbl_Conta_Gerencial.Text = .Fields("DS_CONTA_GERENCIAL").Value
