@@ -152,6 +152,9 @@ Partial Public Class frm_Compras_Ordem_Compra_Itens
                 ' The item stays uninserted and off the rejected list, so the next pass tries it
                 ' again.
                 ProgressBar.Increment(1)
+                Trata_Erros(ex.Message & vbNewLine &
+                            "Natureza do Evento: " &
+                            System.Reflection.MethodInfo.GetCurrentMethod.Name, Name, Nothing)
             End Try
         Next
 
