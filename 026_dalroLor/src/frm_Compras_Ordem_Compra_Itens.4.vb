@@ -321,7 +321,7 @@ SAIR:       st_Status.Text = "Pronto."
                     ' Any freight, other charges or discount on the header triggers this. Only
                     ' VL_FRETE and VL_OUTRAS are zeroed, both in the table and on screen.
                     If Verifica_Frete() = True Then
-                        CnBanco.Execute("UPDATE DBO.TBL_COMPRAS_COTACAO SET VL_FRETE = 0, VL_OUTRAS = 0 WHERE CD_COTACAO = " & CLng(Val(ed_Ordem_Compra.Text)))
+                        CnBanco.Execute("UPDATE DBO.TBL_COMPRAS_ORDEM_COMPRA SET VL_FRETE = 0, VL_OUTRAS = 0 WHERE CD_ORDEM_COMPRA = " & CLng(Val(ed_Ordem_Compra.Text)))
                         frm_Compras_Ordem_Compra.txt_VlFrete_NF.Text = "0,00"
                         frm_Compras_Ordem_Compra.txt_VlOutras.Text = "0,00"
                     End If
