@@ -139,6 +139,8 @@ Partial Public Class frm_Compras_Ordem_Compra_Itens
             ' The last purchases grid is keyed by the product code just loaded into txt_Produto.
             Carrega_Grid_Ultimas_Compras(txt_Produto.Text)
 
+            Loading_Fim(False)
+
 
             frm_Principal.st_Status.Text = "Pronto."
 
