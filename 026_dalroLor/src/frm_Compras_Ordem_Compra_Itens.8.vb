@@ -299,7 +299,7 @@ Partial Public Class frm_Compras_Ordem_Compra_Itens
             Call Loading_Fim(False)
 
             Dim info As String = String.Empty
-            st_Status.Text = "Pronto."
+            If dgv_Detalhamento.RowCount > 0 Then st_Status.Text = "Pronto."
             Exit Sub
 
         Catch ex As Exception
