@@ -235,6 +235,7 @@ Partial Public Class frm_Compras_Solicitacao_Itens
                                 MsgBox("Não é Possível Selecionar Conta do Tipo Sintética!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                                 lbl_Conta_Gerencial.Text = ""
                                 txt_Conta_Gerencial.Text = ""
+                                .Close()
                                 Exit Sub
                             End If
 
@@ -354,6 +355,7 @@ Partial Public Class frm_Compras_Solicitacao_Itens
                                 MsgBox("Não é Possível Selecionar Centro do Tipo Sintético!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                                 lbl_Centro_Custo.Text = ""
                                 txt_Centro_Custo.Text = ""
+                                .Close()
                                 Exit Sub
                             End If
 
@@ -364,6 +366,7 @@ Partial Public Class frm_Compras_Solicitacao_Itens
                                 MsgBox("Centro de Custo se encontra desabilitado!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                                 lbl_Centro_Custo.Text = ""
                                 txt_Centro_Custo.Text = ""
+                                .Close()
                                 Exit Sub
                             End If
 
