@@ -215,6 +215,8 @@ Partial Public Class frm_Compras_Solicitacao_Transferencias
                 Dim MsgErro As String = String.Empty
                 If Not _loteServico.VerificarLote(CInt(txt_Codigo.Text), CInt(txt_Produto.Text), CInt(txt_Lote.Text), MsgErro, Nothing, False) Then
                     Call Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Lote, MsgErro, ErrorIconAlignment.MiddleLeft)
+                Else
+                    Call Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Lote, "", ErrorIconAlignment.MiddleLeft)
                 End If
 
             Catch ex As Exception
