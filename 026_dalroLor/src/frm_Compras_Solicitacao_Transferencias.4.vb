@@ -35,7 +35,12 @@ Partial Public Class frm_Compras_Solicitacao_Transferencias
                 Codigo_Pesquisado = 0
                 strSql = String.Empty
 
-                If .RecordCount <= 0 Then Exit Sub
+                If .RecordCount <= 0 Then
+                    Call Loading_Principal(False)
+                    Call Loading_Fim()
+                    frm_Principal.st_Status.Text = "Pronto."
+                    Exit Sub
+                End If
 
                 If IsNumeric(.Fields("CD_SOLICITACAO").Value) Then txt_Codigo.Text = .Fields("CD_SOLICITACAO").Value
                 If IsNumeric(.Fields("CD_SOLICITACAO").Value) Then lbl_Cod.Text = .Fields("CD_SOLICITACAO").Value
@@ -152,7 +157,7 @@ Partial Public Class frm_Compras_Solicitacao_Transferencias
             ' focus, Shift+End selects from the caret to the end of the text.
             If X_Unidade_Inteira Then
                 txt_NrQuantidade.Text = Format(CDbl(txt_NrQuantidade.Text), "#0")
-                If ActiveControl.Name = txt_NrQuantidade.Name Then SendKeys.Send("+{END}")
+                If ActiveControl IsNot Nothing AndAlso ActiveControl.Name = txt_NrQuantidade.Name Then SendKeys.Send("+{END}")
             End If
 
             frm_Principal.st_Status.Text = "Pronto."
@@ -174,7 +179,7 @@ Partial Public Class frm_Compras_Solicitacao_Transferencias
                 ' lbl_Cod.Text is placed directly into the SQL, so it must hold a number;
                 ' otherwise the query fails and the error goes to Trata_Erros.
                 strSql = "SELECT ISNULL(COUNT(CD_SOLICITACAO),0) AS NR_ITENS " &
-                         "FROM DBO.TBL_COMPRAS_SOLICITACAO " &
+                         "FROM DBO.TBL_COMPRAS_SOLICITACAO_ITENS " &
                          "WHERE (CD_SOLICITACAO = " & lbl_Cod.Text & ")"
 
                 Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, , TbSolicitacao_Total, strSql)
@@ -347,7 +352,7 @@ Partial Public Class frm_Compras_Solicitacao_Transferencias
                     Numero_Casas_Decimais_Quantidade = 2
                     Numero_Casas_Decimais_Vl_Unitario = 2
                 End If
-                If IsNumeric(.Fields("CD_ALMOXARIFADO_PADRAO").Value) Then Cod_Almoxarifado_Padrao = .Fields("CD_ALMOXARIFADO_PADRAO").Value
+                If .RecordCount > 0 AndAlso IsNumeric(.Fields("CD_ALMOXARIFADO_PADRAO").Value) Then Cod_Almoxarifado_Padrao = .Fields("CD_ALMOXARIFADO_PADRAO").Value
                 ' With 0 places the grid column keeps its own format. Otherwise, 3 places gives
                 ' "n3".
                 If Numero_Casas_Decimais_Quantidade > 0 Then dgv_Detalhamento.Columns("NR_QUANTIDADE").DefaultCellStyle.Format = "n" & Numero_Casas_Decimais_Quantidade
