@@ -182,8 +182,8 @@ Partial Public Class frm_Compras_Solicitacao_Transferencias
             End If
 
             ' An empty or non-numeric status makes CDbl raise, which goes to the Catch below.
-            ' Status 2 is refused here, while the UPDATE writes status 3.
-            If CDbl(ed_Status.Text) = 2 Then
+            ' Status 2 and status 3, which the UPDATE writes, are refused here.
+            If CDbl(ed_Status.Text) = 2 OrElse CDbl(ed_Status.Text) = 3 Then
                 MsgBox("A SOLICITAÇÃO DE TRANSFERÊNCIA JÁ ESTA FINALIZADA.", MsgBoxStyle.Critical, My.Application.Info.Title)
                 Exit Sub
             End If
