@@ -426,7 +426,7 @@ Partial Public Class frm_Compras_Solicitacao_Transferencias
 
             Txt_SQL = "SELECT * FROM DBO.TMP_IMPORTAR_LANCAMENTOS WHERE (CD_USUARIO = " & Codigo_Usuario & ")"
 
-            Rst.Open(Txt_SQL, , CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockReadOnly)
+            Rst.Open(Txt_SQL, , CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockReadOnly)
 
             Codigo_Pesquisado = 0
 
