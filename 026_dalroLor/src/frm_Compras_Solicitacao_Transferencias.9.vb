@@ -52,8 +52,7 @@ Partial Public Class frm_Compras_Solicitacao_Transferencias
                 .CursorLocation = CursorLocationEnum.adUseClient
             End With
 
-            Dim Arquivo_Texto As StreamReader
-            Arquivo_Texto = System.IO.File.OpenText(Ds_Arquivo)
+            Using Arquivo_Texto As StreamReader = System.IO.File.OpenText(Ds_Arquivo)
 
             Dim Data_Do_Arquivo_Texto As String = Arquivo_Texto.ReadLine
 
@@ -85,7 +84,9 @@ Partial Public Class frm_Compras_Solicitacao_Transferencias
                 Codigo_Barras = ""
                 Data_Do_Arquivo_Texto = Arquivo_Texto.ReadLine
             Loop
+            End Using
 
+            Try
             With Rst_Coletor
                 If .State = 1 Then .Close()
                 Comando = "SELECT CD_USUARIO, CD_MATERIAL, SUM(NR_QUANTIDADE) AS NR_QUANTIDADE " & _
@@ -159,6 +160,9 @@ Partial Public Class frm_Compras_Solicitacao_Transferencias
                     Loop
                 End If
             End With
+            Finally
+                Call Fechar_Recordset(Rst_Coletor)
+            End Try
 
             If Rst_Materiais.State = 1 Then Rst_Materiais.Close()
 
@@ -287,6 +291,7 @@ Partial Public Class frm_Compras_Solicitacao_Transferencias
                 For i As Integer = 0 To dgv_Detalhamento.RowCount - 1
 
                     Dim rst2 As New ADODB.Recordset
+                    Try
                     With rst2
                         .ActiveConnection = CnBanco
                         .CursorLocation = CursorLocationEnum.adUseClient
@@ -299,6 +304,9 @@ Partial Public Class frm_Compras_Solicitacao_Transferencias
                             Return False
                         End If
                     End With
+                    Finally
+                        Call Fechar_Recordset(rst2)
+                    End Try
                 Next
             End If
 
