@@ -131,6 +131,8 @@ Partial Public Class frm_Compras_Sugestao
 
             For Each strCodigo As String In vStr
 
+                If e.Cancel Then Exit For
+
                 If IsNumeric(strCodigo) Then
 
                     st_Status.Text = "Aguarde... Pesquisando Filial."
@@ -173,6 +175,7 @@ Partial Public Class frm_Compras_Sugestao
 
                     lbl_Filial.Text = ""
                     Call Provider_Erro(frm_Principal.ErrorProvider, ed_Filial, "Código da Filial é Obrigatório.", ErrorIconAlignment.MiddleLeft)
+                    Exit For
 
                 End If
 
