@@ -147,7 +147,7 @@ Partial Public Class frm_Compras_Sugestao
             If (caractere >= "0"c AndAlso caractere <= "9"c) OrElse caractere = ";"c Then stCodigos.Append(caractere)
         Next
 
-        Return stCodigos.ToString()
+        Return String.Join(";", stCodigos.ToString().Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries))
     End Function
 
     Private Function ObterFiltro() As String
@@ -168,27 +168,27 @@ Partial Public Class frm_Compras_Sugestao
         stFiltros.Append($" AND (CONVERT(DATE, DT_LANCAMENTO) BETWEEN CONVERT(DATE, '{Format(CDate(Me.txt_DtEmissao_Inicio.Text), "yyyy-MM-dd")}', 102) AND CONVERT(DATE, '{Format(CDate(Me.txt_DtEmissao_Fim.Text), "yyyy-MM-dd")}', 102))")
 
         ' Filtro de Produto, poder ser Informado Apenas com Numeros Separados por ; (ponto e virgula)
-        If Not String.IsNullOrWhiteSpace(Trim(Me.txt_Produto.Text)) Then
+        If Not String.IsNullOrEmpty(ObterSomenteCodigos(Me.txt_Produto.Text)) Then
             stFiltros.Append($" AND (CD_MATERIAL = {Replace(ObterSomenteCodigos(Me.txt_Produto.Text), ";", " OR CD_MATERIAL = ")})")
         End If
 
         ' Filtro de Sub Grupo, poder ser Informado Apenas com Numeros Separados por ; (ponto e virgula)
-        If IsNumeric(Me.txt_SubGrupo.Text) Then
+        If Not String.IsNullOrEmpty(ObterSomenteCodigos(Me.txt_SubGrupo.Text)) Then
             stFiltros.Append($" AND (CD_SUBGRUPO = {Replace(ObterSomenteCodigos(Me.txt_SubGrupo.Text), ";", " OR CD_SUBGRUPO = ")})")
         End If
 
         ' Filtro de Grupo, poder ser Informado Apenas com Numeros Separados por ; (ponto e virgula)
-        If IsNumeric(Me.txt_Grupo.Text) Then
+        If Not String.IsNullOrEmpty(ObterSomenteCodigos(Me.txt_Grupo.Text)) Then
             stFiltros.Append($" AND (CD_GRUPO = {Replace(ObterSomenteCodigos(Me.txt_Grupo.Text), ";", " OR CD_GRUPO = ")})")
         End If
 
         ' Filtro de Marca, poder ser Informado Apenas com Numeros Separados por ; (ponto e virgula)
-        If IsNumeric(Me.txt_Marca.Text) Then
+        If Not String.IsNullOrEmpty(ObterSomenteCodigos(Me.txt_Marca.Text)) Then
             stFiltros.Append($" AND (CD_MARCA = {Replace(ObterSomenteCodigos(Me.txt_Marca.Text), ";", " OR CD_MARCA = ")})")
         End If
 
         ' Filtro de Fornecedor Principal, poder ser Informado Apenas com Numeros Separados por ; (ponto e virgula)
-        If IsNumeric(Me.txt_Fornecedor_Principal.Text) Then
+        If Not String.IsNullOrEmpty(ObterSomenteCodigos(Me.txt_Fornecedor_Principal.Text)) Then
             stFiltros.Append($" AND (CD_FORNECEDOR = {Replace(ObterSomenteCodigos(Me.txt_Fornecedor_Principal.Text), ";", " OR CD_FORNECEDOR = ")})")
         End If
 
