@@ -8,8 +8,8 @@ Partial Public Class frm_Compras_Sugestao
     ''' Checks each code in ed_Filial, separated by ";". Empty text sets the required-code error,
     ''' clears the label and queries nothing. Every code that is not numeric, including the empty
     ''' item left by a trailing ";", clears the label and sets that same error. Each numeric code is
-    ''' looked up in the current company. The error and label left on screen come from the last code
-    ''' checked, so an earlier failure can be overwritten by a later success.
+    ''' looked up in the current company. Checking stops at the first code that fails, so its error
+    ''' and cleared label stay on screen even when later codes are valid.
     ''' </summary>
     Private Sub ValidarCampoFilial()
         If ed_Filial.Text = "" Then
@@ -46,6 +46,9 @@ Partial Public Class frm_Compras_Sugestao
 
                         If .RecordCount = 0 Then
                             Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, ed_Filial, "Nenhuma Filial com este Código", ErrorIconAlignment.MiddleLeft)
+                            lbl_Filial.Text = ""
+                            .Close()
+                            Exit For
                         Else
                             ' This counts every split item, valid or not. "1;2" shows the
                             ' multiple-selection label as soon as one code is found, and it never
@@ -66,6 +69,7 @@ Partial Public Class frm_Compras_Sugestao
                 Else
                     lbl_Filial.Text = ""
                     Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, ed_Filial, "Código da Filial é Obrigatório.", ErrorIconAlignment.MiddleLeft)
+                    Exit For
                 End If
             Next
         End If
@@ -155,11 +159,11 @@ Partial Public Class frm_Compras_Sugestao
 
             strSql = "(CD_ENTRADA > 0)"
 
-            ' This tests the whole text, not each code. With several codes, such as "1;2",
-            ' IsNumeric fails and no branch filter is added, so every branch of the company is
+            ' Each code separated by ";" is tested. When all are numeric they are all listed in the
+            ' branch filter; otherwise no branch filter is added, so every branch of the company is
             ' returned.
-            If IsNumeric(ed_Filial.Text) Then
-                strSql = strSql & " AND (CD_FILIAL = " & ed_Filial.Text & ")"
+            If Array.TrueForAll(ed_Filial.Text.Split(";"c), Function(c) IsNumeric(c)) Then
+                strSql = strSql & " AND (CD_FILIAL IN (" & ed_Filial.Text.Replace(";", ",") & "))"
             End If
 
             strSql = strSql & " AND (CD_MATERIAL = " & _codigoMaterial & ")"
