@@ -863,7 +863,7 @@ Public Class frm_Concorrente
     Private Sub txt_Cidade_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Cidade.Validating
         Try
 
-            If txt_Cidade.Text = txt_DescCampo Then Exit Sub
+            If txt_Cidade.Text = txt_DescCampo AndAlso txt_Cidade.Text <> "" Then Exit Sub
 
             If IsNumeric(txt_Cidade.Text) Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Cidade."
@@ -906,11 +906,12 @@ Public Class frm_Concorrente
                 Call Centra_Pesquisa(frm_PesqCidade, "frm_Concorrente", False, False)
             End If
 
-            ' If the field is still not numeric after the lookup, both the code and the city label
-            ' are cleared, so no stale city remains.
+            ' If the field is still not numeric after the lookup, the code, the city label and any
+            ' error on the field are cleared, so no stale city remains.
             If Not IsNumeric(txt_Cidade.Text) Then
                 txt_Cidade.Text = ""
                 lbl_Cidade.Text = ""
+                Call Provider_Erro(frm_Principal.ErrorProvider, txt_Cidade, "", ErrorIconAlignment.MiddleLeft)
             End If
 
         Catch ex As Exception
