@@ -433,9 +433,10 @@ Partial Public Class frm_Configuracao_Padrao_Sistema
                     End If
                 End If
             ElseIf Not String.IsNullOrEmpty(txt_Caminho_CTe.Text) Then
-                ' For a malformed path, focus returns to the box, but the event is not cancelled.
+                ' For a malformed path, the event is cancelled so focus stays in the box.
                 MsgBox("O Diretório informado não pode ser utilizado." & vbNewLine & "Verifique a informação inserida.", vbInformation, My.Application.Info.Title)
                 txt_Caminho_CTe.Focus()
+                e.Cancel = True
             End If
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
