@@ -62,6 +62,7 @@ Public Class frm_Configuracoes_Mivorio_EDoc_Relatorios
             ' so every action runs through this one handler.
             If e.KeyCode = Cd_Novo And e.Shift = 0 Then
                 e.Handled = False
+                Call Novo(0)
                 Exit Sub
             End If
             If e.KeyCode = Cd_Salvar And e.Shift = 0 Then ' Botao (Ctrl + S) Salvar
@@ -544,9 +545,9 @@ Public Class frm_Configuracoes_Mivorio_EDoc_Relatorios
                 TbConfiguracao_Mivorio.Fields("DS_SUGESTAO_CATEGORIA_NFE").Value = DBNull.Value
             End If
 
-            If IsNumeric(txtFilial.Text) Then TbConfiguracao_Mivorio.Fields("CD_FILIAL").Value = txtFilial.Text
-            ' CD_FILIAL is written only when the field is numeric. A blank Filial therefore does
-            ' not clear a branch already stored on an edited row.
+            If IsNumeric(txtFilial.Text) Then TbConfiguracao_Mivorio.Fields("CD_FILIAL").Value = txtFilial.Text Else TbConfiguracao_Mivorio.Fields("CD_FILIAL").Value = DBNull.Value
+            ' CD_FILIAL is written when the field is numeric. A blank Filial clears a branch
+            ' already stored on an edited row.
             TbConfiguracao_Mivorio.Update()
 
             frm_Principal.st_Status.Text = "Gravação Concluída com Sucesso."
