@@ -134,25 +134,35 @@ Public Class frm_Confirmacao_Entrega_Notas_Fiscais
                     Exit Sub
                 Case 1 'SO PODE SER FEITA INDICAÇÃO SE ESTIVER EM REFERENTE INDICADO
                     ' Printing can be confirmed only from NÃO CONFIRMADO. The status is read from
-                    ' the current row.
-                    Select Case dgv_Nota_Fiscal.CurrentRow.Cells("DS_SITUACAO_ENTREGA").Value
-                        Case "ENTREGUE"
-                            MsgBox("DOCUMENTO JÁ FOI ENTREGUE!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
-                            Exit Sub
-                        Case "IMPRESSO"
-                            MsgBox("DOCUMENTO JÁ FOI IMPRESSO!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
-                            Exit Sub
-                    End Select
+                    ' each checked row.
+                    dgv_Nota_Fiscal.EndEdit()
+                    For Each Linha_Grid As DataGridViewRow In dgv_Nota_Fiscal.Rows
+                        If Not IsDBNull(Linha_Grid.Cells("X_GERAR").Value) AndAlso Linha_Grid.Cells("X_GERAR").Value = 1 Then
+                            Select Case Linha_Grid.Cells("DS_SITUACAO_ENTREGA").Value
+                                Case "ENTREGUE"
+                                    MsgBox("DOCUMENTO JÁ FOI ENTREGUE!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                                    Exit Sub
+                                Case "IMPRESSO"
+                                    MsgBox("DOCUMENTO JÁ FOI IMPRESSO!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                                    Exit Sub
+                            End Select
+                        End If
+                    Next
                 Case 2 'SO PODE SER FEITA EFETIVAÇÃO SE ESTIVER EM INDICADO
                     ' Delivery can be confirmed only after printing has been confirmed.
-                    Select Case dgv_Nota_Fiscal.CurrentRow.Cells("DS_SITUACAO_ENTREGA").Value
-                        Case "NÃO CONFIRMADO"
-                            MsgBox("DOCUMENTO SEM CONFIRMAÇÃO DE IMPRESSÃO!" & vbNewLine & "PROCESSO NÃO PODE SER REALIZADO.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
-                            Exit Sub
-                        Case "ENTREGUE"
-                            MsgBox("DOCUMENTO JÁ FOI ENTREGUE!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
-                            Exit Sub
-                    End Select
+                    dgv_Nota_Fiscal.EndEdit()
+                    For Each Linha_Grid As DataGridViewRow In dgv_Nota_Fiscal.Rows
+                        If Not IsDBNull(Linha_Grid.Cells("X_GERAR").Value) AndAlso Linha_Grid.Cells("X_GERAR").Value = 1 Then
+                            Select Case Linha_Grid.Cells("DS_SITUACAO_ENTREGA").Value
+                                Case "NÃO CONFIRMADO"
+                                    MsgBox("DOCUMENTO SEM CONFIRMAÇÃO DE IMPRESSÃO!" & vbNewLine & "PROCESSO NÃO PODE SER REALIZADO.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                                    Exit Sub
+                                Case "ENTREGUE"
+                                    MsgBox("DOCUMENTO JÁ FOI ENTREGUE!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                                    Exit Sub
+                            End Select
+                        End If
+                    Next
             End Select
 
             If MsgBox("Confirmar Entrega da Nota Fiscal?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = vbNo Then
@@ -293,7 +303,7 @@ Public Class frm_Confirmacao_Entrega_Notas_Fiscais
 
             Call Centra_Pesquisa_Sem_Maximizar(frm_Configuracoes_Impressao)
 
-            Select Case Me.Tag
+            Select Case If(dgv_Nota_Fiscal.CurrentRow.Cells("DS_ORIGEM").Value = "NFO", 1, Me.Tag)
                 Case 0
                     ' Filters on the current row's CD_LANCAMENTO cell, which holds CD_NOTA for NFO
                     ' rows.
@@ -328,6 +338,8 @@ Public Class frm_Confirmacao_Entrega_Notas_Fiscais
         Try
             If e.KeyCode = Cd_Pesquisar And e.Shift = 0 Then
                 e.Handled = False
+                Call Carrega_Grid()
+                Exit Sub
             End If
 
             If e.KeyCode = Cd_InfoTab And e.Shift = 0 Then
