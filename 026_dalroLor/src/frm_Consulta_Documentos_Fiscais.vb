@@ -123,6 +123,17 @@ Public Class frm_Consulta_Documentos_Fiscais
                 ds_Comando_NotaCompras = ds_Comando_NotaCompras & " AND (NR_DOCUMENTO BETWEEN " & CLng(Val(txt_NrDocumento_Inicial.Text)) & " AND " & CLng(Val(txt_NrDocumento_Final.Text)) & ")"
             End If
 
+            ' The value range is added only when the end value is a number above zero. Values are
+            ' written with a dot as decimal separator, whatever the client's regional format.
+            If IsNumeric(txt_VlFinal.Text) = True AndAlso CDbl(txt_VlFinal.Text) > 0 Then
+                Dim Vl_Inicial As Double = 0
+                If IsNumeric(txt_VlInicial.Text) = True Then Vl_Inicial = CDbl(txt_VlInicial.Text)
+                Dim ds_Valores As String = " AND (VL_TOTAL BETWEEN " & Vl_Inicial.ToString(System.Globalization.CultureInfo.InvariantCulture) & " AND " & CDbl(txt_VlFinal.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
+                ds_Comando_NotaFaturamento = ds_Comando_NotaFaturamento & ds_Valores
+                ds_Comando_NotaEmitida = ds_Comando_NotaEmitida & ds_Valores
+                ds_Comando_NotaCompras = ds_Comando_NotaCompras & ds_Valores
+            End If
+
             If IsNumeric(txt_Filial.Text) = True Then
                 ds_Comando_NotaFaturamento = ds_Comando_NotaFaturamento & " AND (CD_FILIAL = " & txt_Filial.Text & ")"
                 ds_Comando_NotaEmitida = ds_Comando_NotaEmitida & " AND (CD_FILIAL = " & txt_Filial.Text & ")"
@@ -225,6 +236,7 @@ Public Class frm_Consulta_Documentos_Fiscais
             ' AllowUserToAddRows is False, so there is no placeholder row and a RowCount of 0
             ' means the query returned nothing.
             If dgv_Pesquisa.RowCount = 0 Then
+                lbl_VlTotal.Text = Format(0, "Standard")
                 MsgBox("Nenhum Registro Localizado." & Chr(13) & "Verifique seus Critérios de Pesquisa.", vbInformation, My.Application.Info.Title)
             Else
                 ' Compute sums VL_TOTAL over every row of the result table. For example, notes of
@@ -928,8 +940,9 @@ Public Class frm_Consulta_Documentos_Fiscais
 
             Call Centra_Pesquisa(frm_PesqEntidades, "frm_Clientes", False, False)
             ' After the lookup form returns, the credit-limit text is appended to whatever
-            ' lbl_Entidade holds at that point.
-            lbl_Entidade.Text = lbl_Entidade.Text & Get_Limite_Credito_Extenso(txt_Entidade.Text)
+            ' lbl_Entidade holds at that point, unless the label already ends with it.
+            Dim Ds_Limite As String = Get_Limite_Credito_Extenso(txt_Entidade.Text)
+            If Not lbl_Entidade.Text.EndsWith(Ds_Limite) Then lbl_Entidade.Text = lbl_Entidade.Text & Ds_Limite
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
