@@ -124,7 +124,7 @@ Partial Public Class frm_Consulta_Estoque
                 ' only active methods (X_ATIVO = 1) are found.
                 If Me.validarFiliaisCarteiraPagamento = True Then
                     ' CInt rounds decimal text, so "2.5" becomes 2. Text beyond the Integer range
-                    ' throws and goes to Trata_Erros without cancelling.
+                    ' throws, and the overflow handler below cancels validation.
                     strsql = ValidarFiliaisFormaPagamento(CInt(txt_FrPagto.Text), False, False)
 
                 Else
@@ -135,6 +135,8 @@ Partial Public Class frm_Consulta_Estoque
                 End If
 
                 Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, RsFrPagto, strsql)
+
+                Try
 
                 strsql = String.Empty
 
@@ -155,7 +157,11 @@ Partial Public Class frm_Consulta_Estoque
 
                 End If
 
-                RsFrPagto.Close()
+                Finally
+
+                    Call Fechar_Recordset(RsFrPagto)
+
+                End Try
 
                 RsFrPagto = Nothing
 
@@ -166,6 +172,14 @@ Partial Public Class frm_Consulta_Estoque
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_FrPagto, "", ErrorIconAlignment.MiddleLeft)
 
             End If
+
+        Catch ex As OverflowException
+
+            lbl_FrPagto.Text = ""
+
+            Call Provider_Erro(frm_Principal.ErrorProvider, txt_FrPagto, "Nenhuma Registro com este Código", ErrorIconAlignment.MiddleLeft)
+
+            e.Cancel = True
 
         Catch ex As Exception
 
@@ -248,7 +262,7 @@ Partial Public Class frm_Consulta_Estoque
         ' previous serial's movements.
         dgvDetalhamentoMovimentacaoSeries.DataSource = Nothing
 
-        If dgv_Series.Rows.Count > 0 Then
+        If dgv_Series.Rows.Count > 0 AndAlso dgv_Series.CurrentRow IsNot Nothing Then
 
             ' Every selection change runs a new query for the current row's serial.
             Call obterDadosMovimentoEstoqueNumerosSerie(dgv_Series.CurrentRow.Cells("DS_NR_SERIE").Value)
