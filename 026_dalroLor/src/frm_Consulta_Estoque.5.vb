@@ -385,17 +385,14 @@ Partial Public Class frm_Consulta_Estoque
             If Trim(txt_FrPagto.Text) <> "" Then _
                     VarComando += Monta_Filtro_Lista("CD_FORMA_PAGAMENTO", txt_FrPagto.Text)
 
-            If IsNumeric(txt_Grupo.Text) Then _
-                    VarComando += " AND (CD_GRUPO = " &
-                                   Replace(txt_Grupo.Text, ";", " OR CD_GRUPO = ") & ")"
+            If Trim(txt_Grupo.Text) <> "" Then _
+                    VarComando += Monta_Filtro_Lista("CD_GRUPO", txt_Grupo.Text)
 
-            If IsNumeric(txt_SubGrupo.Text) Then _
-                    VarComando += " AND (CD_SUBGRUPO = " &
-                                   Replace(txt_SubGrupo.Text, ";", " OR CD_SUBGRUPO = ") & ")"
+            If Trim(txt_SubGrupo.Text) <> "" Then _
+                    VarComando += Monta_Filtro_Lista("CD_SUBGRUPO", txt_SubGrupo.Text)
 
-            If IsNumeric(txt_Marca.Text) Then _
-                    VarComando += " AND (CD_MARCA = " &
-                                   Replace(txt_Marca.Text, ";", " OR CD_MARCA = ") & ")"
+            If Trim(txt_Marca.Text) <> "" Then _
+                    VarComando += Monta_Filtro_Lista("CD_MARCA", txt_Marca.Text)
 
             If Trim(txt_Nome_Produto.Text) <> "" Then _
                     VarComando += " AND (DS_MATERIAL Like '%" & Replace(txt_Nome_Produto.Text, "'", "''") & "%')"
@@ -468,17 +465,14 @@ Partial Public Class frm_Consulta_Estoque
             If Trim(txt_FrPagto.Text) <> "" Then _
                     VarComando += Monta_Filtro_Lista("CD_FORMA_PAGAMENTO", txt_FrPagto.Text)
 
-            If IsNumeric(txt_Grupo.Text) Then _
-                    VarComando += " AND (CD_GRUPO = " &
-                                   Replace(txt_Grupo.Text, ";", " OR CD_GRUPO = ") & ")"
+            If Trim(txt_Grupo.Text) <> "" Then _
+                    VarComando += Monta_Filtro_Lista("CD_GRUPO", txt_Grupo.Text)
 
-            If IsNumeric(txt_SubGrupo.Text) Then _
-                    VarComando += " AND (CD_SUBGRUPO = " &
-                                   Replace(txt_SubGrupo.Text, ";", " OR CD_SUBGRUPO = ") & ")"
+            If Trim(txt_SubGrupo.Text) <> "" Then _
+                    VarComando += Monta_Filtro_Lista("CD_SUBGRUPO", txt_SubGrupo.Text)
 
-            If IsNumeric(txt_Marca.Text) Then _
-                    VarComando += " AND (CD_MARCA = " &
-                                   Replace(txt_Marca.Text, ";", " OR CD_MARCA = ") & ")"
+            If Trim(txt_Marca.Text) <> "" Then _
+                    VarComando += Monta_Filtro_Lista("CD_MARCA", txt_Marca.Text)
 
             If Trim(txt_Nome_Produto.Text) <> "" Then _
                     VarComando += " AND (DS_MATERIAL Like '%" & Replace(txt_Nome_Produto.Text, "'", "''") & "%')"
