@@ -105,7 +105,7 @@ Partial Public Class frm_Consulta_Estoque
             dgv_Agregados.Columns("DS_FILIAL_AGREGADO").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
             dgv_Agregados.Columns("CD_MATERIAL_AGREGADO").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
             dgv_Agregados.Columns("DS_MATERIAL_AGREGADO").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
-            dgv_Agregados.Columns("DS_UNIDADE_AGREGADO").HeaderCell.Style.Alignment = DataGridViewContentAlignment.TopLeft
+            dgv_Agregados.Columns("DS_UNIDADE_AGREGADO").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
             dgv_Agregados.Columns("VL_CUSTO_MEDIO_AGREGADO").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleRight
             dgv_Agregados.Columns("VL_MINIMO_VENDA_AGREGADO").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleRight
             dgv_Agregados.Columns("VL_VENDA_AGREGADO").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleRight
