@@ -153,6 +153,7 @@ Partial Public Class frm_Consulta_Estoque
                                     Me.nav_Bar.BindingSource = Bs_Estoque_Generico
                                 Else
                                     tab_Principal.SelectedIndex = 0
+                                    .Close()
                                     Exit Sub
                                 End If
                             Case "Agregados"
@@ -161,6 +162,7 @@ Partial Public Class frm_Consulta_Estoque
                                     Me.nav_Bar.BindingSource = Bs_Estoque_Agregado
                                 Else
                                     tab_Principal.SelectedIndex = 0
+                                    .Close()
                                     Exit Sub
                                 End If
                             Case "Estoque"
@@ -192,7 +194,7 @@ Partial Public Class frm_Consulta_Estoque
                                 Get_Ordens_Compra()
                         End Select
 
-                        ' The recordset is closed only after the tab grid has been loaded.
+                        ' The recordset is closed after the tab grid has been loaded.
                         .Close()
                     End With
                 End If
