@@ -81,6 +81,7 @@ Partial Public Class frm_Consulta_Estoque
                     Abrir_RecordSet(MethodBase.GetCurrentMethod.Name, Name, 0, Rst, Strsql)
                     Strsql = String.Empty
 
+                    Try
                     If .RecordCount = 0 Then
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_SubGrupo, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
                         ' Cancelling keeps focus in the field, so the user cannot leave it with an
@@ -95,7 +96,9 @@ Partial Public Class frm_Consulta_Estoque
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_SubGrupo, "", ErrorIconAlignment.MiddleLeft)
                     End If
 
-                    .Close()
+                    Finally
+                    Call Fechar_Recordset(Rst)
+                    End Try
                     Rst = Nothing
                 End With
 
@@ -166,6 +169,7 @@ Partial Public Class frm_Consulta_Estoque
                     Abrir_RecordSet(MethodBase.GetCurrentMethod.Name, Name, 0, Rst, Strsql)
                     Strsql = String.Empty
 
+                    Try
                     If .RecordCount = 0 Then
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_Marca, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
@@ -174,7 +178,9 @@ Partial Public Class frm_Consulta_Estoque
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_Marca, "", ErrorIconAlignment.MiddleLeft)
                     End If
 
-                    .Close()
+                    Finally
+                    Call Fechar_Recordset(Rst)
+                    End Try
                     Rst = Nothing
                 End With
 
@@ -328,6 +334,7 @@ Partial Public Class frm_Consulta_Estoque
 
                     Abrir_RecordSet(MethodBase.GetCurrentMethod.Name, Name, 0, Rst, Strsql)
                     Strsql = String.Empty
+                    Try
                     If .RecordCount = 0 Then
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_Empresa, "Nenhuma Empresa com este Código.", ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
@@ -336,7 +343,9 @@ Partial Public Class frm_Consulta_Estoque
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_Empresa, "", ErrorIconAlignment.MiddleLeft)
                     End If
 
-                    .Close()
+                    Finally
+                    Call Fechar_Recordset(Rst)
+                    End Try
                     Rst = Nothing
                 End With
 
@@ -466,6 +475,7 @@ Partial Public Class frm_Consulta_Estoque
                     Abrir_RecordSet(MethodBase.GetCurrentMethod.Name, Name, 0, Rst, Strsql)
                     Strsql = String.Empty
 
+                    Try
                     If .RecordCount = 0 Then
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_Localizacao_Estoque_Cadastro, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
@@ -474,7 +484,9 @@ Partial Public Class frm_Consulta_Estoque
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_Localizacao_Estoque_Cadastro, "", ErrorIconAlignment.MiddleLeft)
                     End If
 
-                    .Close()
+                    Finally
+                    Call Fechar_Recordset(Rst)
+                    End Try
                     Rst = Nothing
                 End With
 
