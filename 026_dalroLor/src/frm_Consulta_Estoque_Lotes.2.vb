@@ -59,8 +59,8 @@ Partial Public Class frm_Consulta_Estoque_Lotes
                     End If
                 Next
                 ' Drops the trailing semicolon added after the last lot, e.g. "A12;B07;" becomes
-                ' "A12;B07". Expects at least one selected row.
-                frm_Materiais_Etiquetas.txt_Lote.Text = Mid(frm_Materiais_Etiquetas.txt_Lote.Text, 1, Len(frm_Materiais_Etiquetas.txt_Lote.Text) - 1)
+                ' "A12;B07". Skipped when no row is selected.
+                If Len(frm_Materiais_Etiquetas.txt_Lote.Text) > 0 Then frm_Materiais_Etiquetas.txt_Lote.Text = Mid(frm_Materiais_Etiquetas.txt_Lote.Text, 1, Len(frm_Materiais_Etiquetas.txt_Lote.Text) - 1)
                 Provider_Erro(frm_Principal.ErrorProvider, frm_Materiais_Etiquetas.txt_Lote, "", ErrorIconAlignment.MiddleLeft)
                 ' Queues a Tab keystroke for the window that has focus.
                 System.Windows.Forms.SendKeys.Send("{TAB}")
