@@ -36,7 +36,7 @@ Partial Public Class frm_Consulta_Estoque_Lotes
                     ' code the item had before this selection. A blank box is passed as 0.
                     frm_Notas_Faturamento_Itens.PesquisaLoteAnterior(IIf(String.IsNullOrWhiteSpace(frm_Notas_Faturamento_Itens.txt_Lote.Text), 0, frm_Notas_Faturamento_Itens.txt_Lote.Text))
                     frm_Notas_Faturamento_Itens.txt_Lote.Text = dgv_Estoque.CurrentRow.Cells("CD_LOTE").Value
-                    frm_Notas_Faturamento_Itens.lbl_Lote.Text = dgv_Estoque.CurrentRow.Cells("DS_LOTE").Value
+                    frm_Notas_Faturamento_Itens.lbl_Lote.Text = $"{dgv_Estoque.CurrentRow.Cells("DS_LOTE").Value}"
 
                     ' AndAlso keeps the DBNull test ahead of IsNullOrWhiteSpace, because
                     ' converting DBNull to String throws. The result is that every argument to
@@ -96,7 +96,7 @@ Partial Public Class frm_Consulta_Estoque_Lotes
                     ' is replaced, with 0 when the box is blank.
                     frm_Pedidos_Itens.PesquisaLoteAnterior(IIf(String.IsNullOrWhiteSpace(frm_Pedidos_Itens.txt_Lote.Text), 0, frm_Pedidos_Itens.txt_Lote.Text))
                     frm_Pedidos_Itens.txt_Lote.Text = dgv_Estoque.CurrentRow.Cells("CD_LOTE").Value
-                    frm_Pedidos_Itens.lbl_Lote.Text = dgv_Estoque.CurrentRow.Cells("DS_LOTE").Value
+                    frm_Pedidos_Itens.lbl_Lote.Text = $"{dgv_Estoque.CurrentRow.Cells("DS_LOTE").Value}"
 
                     ' Each cell is turned into a string, and DBNull or blank cells become
                     ' String.Empty before they reach PreencherObservacaoLote.
