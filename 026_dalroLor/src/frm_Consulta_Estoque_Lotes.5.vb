@@ -84,7 +84,7 @@ Partial Public Class frm_Consulta_Estoque_Lotes
                     frm_Principal.st_Status.Text = "Aguarde... Buscando Unidade Produto de Entrada."
                     Application.DoEvents()
 
-                    Ds_Abreviatura = Busca_Campo_Tabela(Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, "DS_ABREVIATURA", "SEL_MATERIAIS", "CD_MATERIAL = " + Cod_Fracionado, "", "")
+                    Ds_Abreviatura = Busca_Campo_Tabela(Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, "DS_ABREVIATURA", "SEL_MATERIAIS", "CD_MATERIAL = " + CStr(CLng(frm_Pedidos_Rapido.txt_Produto.Text)), "", "")
 
 
                     'Gera Itens de Entrada do Fracionamento - Caso ->        Cod_Fracionado     = Produto de Entrada
@@ -120,13 +120,13 @@ Partial Public Class frm_Consulta_Estoque_Lotes
                                                                        " ?, " & _
                                                                        " ?, " & _
                                                                        " " & Replace(CStr(CDbl(frm_Pedidos_Rapido.txt_NrQuantidade.Text)), ",", ".") & ", " & _
-                                                                       " " & Replace(CStr(CDbl(Busca_CustoMedio(Cod_Fracionado, Codigo_Filial))), ",", ".") & ", " & _
-                                                                       " " & Replace(CStr(CDbl(Busca_CustoMedio(Cod_Fracionado, Codigo_Filial)) * CDbl(frm_Pedidos_Rapido.txt_NrQuantidade.Text)), ",", ".") & ", " & _
+                                                                       " " & Replace(CStr(CDbl(Busca_CustoMedio(frm_Pedidos_Rapido.txt_Produto.Text, Codigo_Filial))), ",", ".") & ", " & _
+                                                                       " " & Replace(CStr(CDbl(Busca_CustoMedio(frm_Pedidos_Rapido.txt_Produto.Text, Codigo_Filial)) * CDbl(frm_Pedidos_Rapido.txt_NrQuantidade.Text)), ",", ".") & ", " & _
                                                                         " GETDATE(),  " & _
                                                                         " GETDATE()) "
 
                     ' The entry material is the order's product from txt_Produto, and its unit is
-                    ' the one looked up from Cod_Fracionado. The lot comes from the grid's current
+                    ' the one looked up from that same product. The lot comes from the grid's current
                     ' row, so a row must be current here.
                     Executa_Sql(Sql, frm_Pedidos_Rapido.txt_Produto.Text, CStr(dgv_Estoque.CurrentRow.Cells("CD_LOTE").Value), frm_Pedidos_Rapido.lbl_Produto.Text, Ds_Abreviatura)
 
@@ -189,7 +189,7 @@ Partial Public Class frm_Consulta_Estoque_Lotes
                                                                          "'" & Replace(Ds_AbreviaturaSaida, "'", "''") & "', " & _
                                                                          " " & Replace(CStr(CDbl(frm_Pedidos_Rapido.txt_NrQuantidade.Text) * CDbl(Nr_Densidade)), ",", ".") & ", " & _
                                                                          " " & Replace(CStr(CDbl(Busca_CustoMedio(Cd_ProdutoSaida, Codigo_Filial))), ",", ".") & ", " & _
-                                                                         " " & Replace(CStr(CDbl(Busca_CustoMedio(Cd_ProdutoSaida, Codigo_Filial)) * CDbl(frm_Pedidos_Rapido.txt_NrQuantidade.Text)), ",", ".") & ", " & _
+                                                                         " " & Replace(CStr(CDbl(Busca_CustoMedio(Cd_ProdutoSaida, Codigo_Filial)) * CDbl(frm_Pedidos_Rapido.txt_NrQuantidade.Text) * CDbl(Nr_Densidade)), ",", ".") & ", " & _
                                                                           " GETDATE(),  " & _
                                                                           " GETDATE()) "
 
@@ -236,6 +236,7 @@ Partial Public Class frm_Consulta_Estoque_Lotes
                     Abrir_RecordSet(Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, Rst_Registro, Sql)
                     Sql = String.Empty
 
+                    Try
                     If .RecordCount > 0 Then
 
                         Do While Not .EOF
@@ -256,7 +257,9 @@ Partial Public Class frm_Consulta_Estoque_Lotes
 
                     End If
 
-                    .Close()
+                    Finally
+                        Call Fechar_Recordset(Rst_Registro)
+                    End Try
                     Rst_Registro = Nothing
                 End With
 
