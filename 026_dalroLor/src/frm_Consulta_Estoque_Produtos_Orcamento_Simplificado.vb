@@ -192,6 +192,8 @@ Public Class frm_Consulta_Estoque_Produtos_Orcamento_Simplificado
             ' kept.
             If frm_Chamou = "" Then frm_Chamou = frm_Nome
 
+            If dgv_Estoque.CurrentRow Is Nothing Then Exit Sub
+
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Estoque Almoxarifado."
             System.Windows.Forms.Application.DoEvents()
 
@@ -234,6 +236,8 @@ Public Class frm_Consulta_Estoque_Produtos_Orcamento_Simplificado
     Private Sub Get_Estoque_Lotes()
         Try
             If frm_Chamou = "" Then frm_Chamou = frm_Nome
+
+            If dgv_Estoque.CurrentRow Is Nothing Then Exit Sub
 
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Estoque Lotes."
             System.Windows.Forms.Application.DoEvents()
