@@ -125,7 +125,7 @@ Public Class frm_Consulta_Indices_Venda_Forma_Pagto
 
             Ds_VlVenda_Indice_FrPagto.Clear()
 
-            Call Set_Data_Pesquisa("SELECT * FROM DBO.SRE_TMP_MATERIAIS_VALOR_INDICE_FORMA_PAGAMENTO WHERE (" & Ped_Produto & ")", Ds_VlVenda_Indice_FrPagto, "SRE_TMP_MATERIAIS_VALOR_INDICE_FORMA_PAGAMENTO", 0)
+            Call Set_Data_Pesquisa("SELECT * FROM DBO.SRE_TMP_MATERIAIS_VALOR_INDICE_FORMA_PAGAMENTO WHERE (CD_USUARIO = " & Codigo_Usuario & ") AND (" & Ped_Produto & ")", Ds_VlVenda_Indice_FrPagto, "SRE_TMP_MATERIAIS_VALOR_INDICE_FORMA_PAGAMENTO", 0)
 
             Bs_VlVenda_Indice_FrPagto.DataSource = Ds_VlVenda_Indice_FrPagto
             Bs_VlVenda_Indice_FrPagto.DataMember = Ds_VlVenda_Indice_FrPagto.Tables("SRE_TMP_MATERIAIS_VALOR_INDICE_FORMA_PAGAMENTO").TableName
@@ -211,7 +211,7 @@ Public Class frm_Consulta_Indices_Venda_Forma_Pagto
                 End If
             Next
 
-            If X_Estado_Linha = True Then
+            If X_Estado_Linha = True Or X_Selecao_Atual = False Then
                 frm_Principal.st_Status.Text = "Aguarde... Configurando Relatório."
                 System.Windows.Forms.Application.DoEvents()
 
