@@ -786,7 +786,7 @@ Public Class frm_Contabilidade_Cadastro_de_Complementares
     Private Sub btn_Imprimir_Click(sender As Object, e As EventArgs) Handles btn_Imprimir.Click
         Try
             frm_Chamou = Me.Name
-            SendKeys.Send("{" + Busca_Descricao_Tecla(Cd_Pesquisar) + "}")
+            Call Relatorio()
         Catch Ex As Exception
             Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
@@ -838,7 +838,7 @@ Public Class frm_Contabilidade_Cadastro_de_Complementares
                         MsgBox("Nenhum Registro Localizado!" & vbNewLine & "O Código Digitado é Utilizado Apenas para Pesquisa.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                         If txt_Operacao.Enabled = True Then txt_Operacao.Focus()
                         txt_Codigo.Text = ""
-                        Call Novo(0)
+                        If IsNumeric(lbl_Cod.Text) Then Call Novo(0) Else txt_Codigo.Text = Busca_MaxItem("CD_OPERACAO_FISCAL", "TBL_OPERACAO_FISCAL", "")
                     End If
                     .Close()
                 End With
