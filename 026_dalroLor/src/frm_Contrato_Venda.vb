@@ -219,6 +219,8 @@ Public Class frm_Contrato_Venda
         Call Loading_Inicia(False)
 
         Call Deleta_Dados("TBL_CONTRATOS", "(CD_CONTRATO = " & CLng(ed_Contrato.Text) & ")")
+
+        Call Controla_Botoes(4)
       Else
         If MsgBox("Cancelar Cadastro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = MsgBoxResult.No Then
           Exit Sub
@@ -483,7 +485,7 @@ Public Class frm_Contrato_Venda
 
             ' Format "Standard" gives two decimals with group separators per the current culture,
             ' e.g. 1234.5 shows as 1.234,50 under pt-BR.
-            txt_Clausula_Segunda.Text = "O preço total do equipamento, objeto de presente contrato, é de R$ " & Format(CDbl(frm_Pedidos.ed_VlTotalNF.Text), "Standard") & " (" & NumeroToExtenso(CDec(CDbl(frm_Pedidos.ed_VlTotalNF.Text) + CDbl(frm_Pedidos.ed_VlIPI.Text))) & "), valor que será pago pela COMPRADORA nos seguintes prazos e condições:"
+            txt_Clausula_Segunda.Text = "O preço total do equipamento, objeto de presente contrato, é de R$ " & Format(CDbl(frm_Pedidos.ed_VlTotalNF.Text), "Standard") & " (" & NumeroToExtenso(CDec(CDbl(frm_Pedidos.ed_VlTotalNF.Text))) & "), valor que será pago pela COMPRADORA nos seguintes prazos e condições:"
 
             st_Status.Text = "Aguarde... Buscando Financeiro do Pedido."
             Application.DoEvents()
@@ -493,8 +495,7 @@ Public Class frm_Contrato_Venda
 
             With TbPedidos_Itens_Financeiro
               .ActiveConnection = ConexaoBD.CnBanco
-              ' Client-side cursor so RecordCount is the real number of installments used in the
-              ' percentage.
+              ' Client-side cursor so RecordCount is the real number of installments.
               .CursorLocation = CursorLocationEnum.adUseClient
 
               Sql = "SELECT DT_VENCIMENTO, NR_PARCELA, VL_PARCELA FROM DBO.TBL_PEDIDOS_PARCELAS WHERE (CD_PEDIDO = " & CLng(ed_Lancamento.Text) & ")"
@@ -507,10 +508,9 @@ Public Class frm_Contrato_Venda
                   st_Status.Text = "Aguarde... Gerando Claúsula Segunda."
                   Application.DoEvents()
 
-                  ' The percentage reduces to 100 divided by the number of installments,
-                  ' VL_PARCELA / (VL_PARCELA × RecordCount) × 100. With 4 installments every line
-                  ' reads 25,00 whatever its value.
-                  txt_Clausula_Segunda.Text &= vbNewLine & .Fields("NR_PARCELA").Value & ": " & Format(.Fields("VL_PARCELA").Value, "Standard") & " (" & NumeroToExtenso(CDec(CDbl(.Fields("VL_PARCELA").Value))) & ")" & " com vencimento para o dia " & .Fields("DT_VENCIMENTO").Value & " correspondente à " & Format(CDbl(.Fields("VL_PARCELA").Value) / (CDbl(.Fields("VL_PARCELA").Value) * .RecordCount) * 100, "Standard") & "% do valor do objeto do presente instrumento de Compra e Venda."
+                  ' The percentage is the installment's share of the total price stated above,
+                  ' VL_PARCELA / ed_VlTotalNF × 100.
+                  txt_Clausula_Segunda.Text &= vbNewLine & .Fields("NR_PARCELA").Value & ": " & Format(.Fields("VL_PARCELA").Value, "Standard") & " (" & NumeroToExtenso(CDec(CDbl(.Fields("VL_PARCELA").Value))) & ")" & " com vencimento para o dia " & .Fields("DT_VENCIMENTO").Value & " correspondente à " & Format(CDbl(.Fields("VL_PARCELA").Value) / CDbl(frm_Pedidos.ed_VlTotalNF.Text) * 100, "Standard") & "% do valor do objeto do presente instrumento de Compra e Venda."
 
                   .MoveNext()
                 Loop
@@ -591,8 +591,9 @@ Public Class frm_Contrato_Venda
                   txt_Paragrafo_Segundo.Text = .Fields("DS_PARAGRAFO_SEGUNDO").Value
                 End If
 
-                .Clone(LockTypeEnum.adLockUnspecified)
               End If
+
+              .Close()
             End With
             TbContratos_Configuracao_Padrao = Nothing
 
@@ -765,7 +766,7 @@ Public Class frm_Contrato_Venda
       'Código do Contrato: O campo é o Código do Pedido = Código Orçamento.
       ed_Lancamento.Text = frm_Pedidos.lbl_Cod.Text
 
-      lab_Vendedor.Text = frm_Pedidos.txt_Vendedor.Text
+      lab_Vendedor.Text = frm_Pedidos.lbl_Vendedor.Text
 
       st_Status.Text = "Pronto."
     Catch ex As Exception
@@ -851,7 +852,7 @@ Public Class frm_Contrato_Venda
       ElseIf e.KeyCode = Cd_InfoTab And e.Shift = False Then
         e.Handled = False
 
-        Call Informacao_Tabelas(Me, "TBL_LAUDO_ANALISE_CARACTERISTICAS_QUIMICAS", "SEL_CONTRATOS")
+        Call Informacao_Tabelas(Me, "TBL_CONTRATOS", "SEL_CONTRATOS")
       ElseIf e.KeyCode = Cd_Sair And e.Shift = False Then 'OUT 
         e.Handled = False
 
