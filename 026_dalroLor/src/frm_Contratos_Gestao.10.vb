@@ -196,7 +196,7 @@ Partial Public Class frm_Contratos_Gestao
                 St_Where_Pesquisa = "SELECT * " &
                                     "FROM DBO.SRE_TMP_CONTRATOS_GESTAO " &
                                     "WHERE (CD_CONTRATO >= 0) AND (X_GERAR = 1)  AND (NR_QUANTIDADE > 0) AND (CD_USUARIO = " & Variaveis.Codigo_Usuario & ") " &
-                                    "ORDER BY CD_ENTIDADE, CD_SERVICO, CD_LISTA_SERVICO"
+                                    "ORDER BY CD_ENTIDADE, CD_LISTA_SERVICO, CD_SERVICO"
 
                 Call Abrir_RecordSet(Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, Rst_Contratos, St_Where_Pesquisa)
                 St_Where_Pesquisa = String.Empty
@@ -231,7 +231,7 @@ Partial Public Class frm_Contratos_Gestao
                         If .Fields("X_GERAR").Value = True Then
 
                             'Quebra no Cliente
-                            If (Contador_Entidade <> 0) AndAlso ((Contador_Entidade <> txt_Entidade.Text) Or (Contador_Servico <> .Fields("CD_SERVICO").Value) Or (contador_Lista_Servico <> .Fields("CD_LISTA_SERVICO").Value)) Then
+                            If (Contador_Entidade <> 0) AndAlso ((Contador_Entidade <> txt_Entidade.Text) Or (contador_Lista_Servico <> .Fields("CD_LISTA_SERVICO").Value)) Then
                                 If Cod_Titulo > 0 Then
                                     frm_Principal.st_Status.Text = "Aguarde... Atualizando Observações da OS " & Cod_Titulo & " Gerada."
                                     Application.DoEvents()
@@ -250,8 +250,11 @@ Partial Public Class frm_Contratos_Gestao
                             If Trim(St_Obs_Titulo) = "" Then
                                 ' Example after contracts 15 and 22: " Contrato Nr.: 15;22;".
                                 St_Obs_Titulo = " Contrato Nr.: " & .Fields("CD_CONTRATO").Value & ";"
-                            ElseIf St_Obs_Titulo.IndexOf(.Fields("CD_CONTRATO").Value & ";") < 0 Then
+                            ElseIf St_Obs_Titulo.Replace(" ", ";").IndexOf(";" & .Fields("CD_CONTRATO").Value & ";") < 0 Then
                                 St_Obs_Titulo = St_Obs_Titulo & .Fields("CD_CONTRATO").Value & ";"
+                                If CDbl(.Fields("CD_CONTRATO").Value) > 0 Then
+                                    ConexaoBd.CnBanco.Execute("INSERT INTO DBO.TBL_CONTRATOS_GESTAO_NOTAS(CD_CONTRATO, CD_LANCAMENTO_FATURAMENTO) VALUES (" & .Fields("CD_CONTRATO").Value & ", " & Cod_Titulo & ")")
+                                End If
                             End If
 
                             ' A new invoice starts on the first row and whenever the service list
@@ -292,6 +295,7 @@ Partial Public Class frm_Contratos_Gestao
 
                                     '----------------------------------------
                                     'concatena observacoes da tela com as dos contratos
+                                    St_OBS = String.Empty
                                     If Trim(txt_OBS.Text) <> "" Then
                                         ' Notes are joined with single spaces: screen text first,
                                         ' then the contract's DS_OBS_NF, then its DS_OBS when the
