@@ -137,8 +137,12 @@ Partial Public Class frm_Contratos_Gestao
 
             End With
 
-            ' Keeps the converted value exactly as it was loaded.
-            valorSalvo = CDec(txtValorConvertido.Text)
+            ' Keeps the converted value exactly as it was loaded; a NULL value is kept as zero.
+            If IsNumeric(TbContratos_Gestao.Fields!VL_CONVERTIDO.Value) Then
+                valorSalvo = CDec(TbContratos_Gestao.Fields!VL_CONVERTIDO.Value)
+            Else
+                valorSalvo = 0D
+            End If
 
             ' Records the text of whichever control has focus after the fill.
             If Me.ActiveControl IsNot Nothing Then txt_DescCampo = Me.ActiveControl.Text
@@ -180,9 +184,6 @@ Partial Public Class frm_Contratos_Gestao
             frm_Principal.st_Status.Text = "Aguarde... Adicionando Novo Registro."
             Application.DoEvents()
 
-            ' The hosted WPF employee search is cleared separately from the form's own controls.
-            CType(ehtFuncionario.Child, ucPesquisaFuncionario).limpar()
-
             ' ==================================================================================
             ' VERIFICA SE FOI CLICADO EM NOVO E GRAVA SE NECESSARIO
             ' ==================================================================================
@@ -191,7 +192,10 @@ Partial Public Class frm_Contratos_Gestao
 
                 ' When New is disabled, nothing past this point runs and the form keeps its
                 ' contents.
-                If btn_Novo.Enabled = False Then Exit Sub
+                If btn_Novo.Enabled = False Then
+                    frm_Principal.st_Status.Text = "Pronto."
+                    Exit Sub
+                End If
 
                 ' A disabled Edit button is taken to mean the record is already being edited, so
                 ' the user is asked whether to save before the form is cleared.
@@ -211,6 +215,9 @@ Partial Public Class frm_Contratos_Gestao
             If Comando = 2 Then
                 If TbContratos_Gestao.State = 1 Then TbContratos_Gestao.Close()
             End If
+
+            ' The hosted WPF employee search is cleared separately from the form's own controls.
+            CType(ehtFuncionario.Child, ucPesquisaFuncionario).limpar()
 
             Type_Cast(Me)
 
