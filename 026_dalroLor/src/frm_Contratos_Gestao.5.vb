@@ -213,7 +213,7 @@ Partial Public Class frm_Contratos_Gestao
                 txtValorConvertido.Text = 0
             End If
 
-            txtValorConvertido.Text = IIf(Funcoes.ToDecimal(txt_VlContrato.Text, 0) <= 0, Funcoes.ConverterValorCasasDecimais(numeroCasasDecimais, Decimal.Zero), Funcoes.ConverterValorCasasDecimais(numeroCasasDecimais, CDec(txtValorConvertido.Text)))
+            txtValorConvertido.Text = IIf(Funcoes.ToDecimal(txtValorConvertido.Text, 0) <= 0, Funcoes.ConverterValorCasasDecimais(numeroCasasDecimais, Decimal.Zero), Funcoes.ConverterValorCasasDecimais(numeroCasasDecimais, CDec(txtValorConvertido.Text)))
 
             ' The exchange rate always uses 4 decimal places, whatever numeroCasasDecimais holds.
             ' Text that is not numeric is replaced by a zero literal written with a comma
