@@ -5,6 +5,10 @@ Partial Public Class frm_Contratos_Gestao
 
     Private Sub Gerar_Ordem_Servico()
 
+        Dim TbLocalFixos As Recordset = Nothing
+        Dim TbLocalValores As Recordset = Nothing
+        Dim TbLocalEquipamentos As Recordset = Nothing
+
         Try
 
             If IsNumeric(lbl_Cod.Text) = False Then Exit Sub
@@ -100,7 +104,7 @@ Partial Public Class frm_Contratos_Gestao
                                "                                DT_LANCAMENTO, " &
                                "                             DS_CLIENTE, " &
                                " DS_OBS, CD_CONTRATO, VL_COTACAO)" &
-                               "SELECT" & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & "   CD_EMPRESA, CD_FILIAL, " & Codigo_Usuario & " , " & Codigo_Usuario & ", " & X_Cd_Status & ", " & IIf(Trim(X_Cd_Config) <> "", X_Cd_Config, "NULL") & ", " & IIf(IsNumeric(txt_Equipamento.Text), txt_Equipamento.Text, "NULL") & ", '" & IIf(IsNumeric(txt_Equipamento.Text), Replace(lbl_Equipamento.Text, "'", "''"), "NULL") & "', " & "GETDATE(),   GETDATE(),      CD_ENTIDADE, CD_CARTEIRA, CD_FORMA_PAGAMENTO, DATEADD(dd, 0, DATEDIFF(dd, 0, GETDATE())), DATEADD(dd, 0, DATEDIFF(dd, 0, GETDATE())), DS_ENTIDADE, DS_OBS, CD_CONTRATO,     1         FROM DBO.SEL_CONTRATOS_GESTAO WHERE CD_CONTRATO = " & lbl_Cod.Text)
+                               "SELECT" & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & "   CD_EMPRESA, CD_FILIAL, " & Codigo_Usuario & " , " & Codigo_Usuario & ", " & X_Cd_Status & ", " & IIf(Trim(X_Cd_Config) <> "", X_Cd_Config, "NULL") & ", " & IIf(IsNumeric(txt_Equipamento.Text), txt_Equipamento.Text, "NULL") & ", " & IIf(IsNumeric(txt_Equipamento.Text), "'" & Replace(lbl_Equipamento.Text, "'", "''") & "'", "NULL") & ", " & "GETDATE(),   GETDATE(),      CD_ENTIDADE, CD_CARTEIRA, CD_FORMA_PAGAMENTO, DATEADD(dd, 0, DATEDIFF(dd, 0, GETDATE())), DATEADD(dd, 0, DATEDIFF(dd, 0, GETDATE())), DS_ENTIDADE, DS_OBS, CD_CONTRATO,     1         FROM DBO.SEL_CONTRATOS_GESTAO WHERE CD_CONTRATO = " & lbl_Cod.Text)
 
             Dim X_Cd_Ordem As Long = Busca_Identity("TBL_ORDEM_SERVICO")
 
@@ -120,7 +124,7 @@ Partial Public Class frm_Contratos_Gestao
 
             Dim X_Item As Long = 1
 
-            Dim TbLocalFixos As New Recordset
+            TbLocalFixos = New Recordset
 
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Valores Fixos."
 
@@ -173,7 +177,7 @@ Partial Public Class frm_Contratos_Gestao
 
             TbLocalFixos = Nothing
 
-            Dim TbLocalValores As New Recordset
+            TbLocalValores = New Recordset
 
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Valores Variáveis."
 
@@ -228,7 +232,7 @@ Partial Public Class frm_Contratos_Gestao
 
             If X_Gerar_Equipamentos_OS = True Then
 
-                Dim TbLocalEquipamentos As New Recordset
+                TbLocalEquipamentos = New Recordset
 
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Valores Variáveis."
 
@@ -321,6 +325,10 @@ Partial Public Class frm_Contratos_Gestao
             Catch ex_1 As Exception
 
             End Try
+
+            Fechar_Recordset(TbLocalFixos)
+            Fechar_Recordset(TbLocalValores)
+            Fechar_Recordset(TbLocalEquipamentos)
 
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 
