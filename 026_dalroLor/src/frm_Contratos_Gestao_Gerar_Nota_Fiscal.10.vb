@@ -109,11 +109,11 @@ Partial Public Class frm_Contratos_Gestao_Gerar_Nota_Fiscal
             txt_DtCompetencia.Text = txt_DtCompetencia.Text.Replace("/", "")
 
             If Not Trim(txt_DtCompetencia.Text) = "" Then
-                ' Only the first two digits are checked as the month, so "13..." is rejected but
-                ' "00" passes. A non-digit there makes CDbl throw, which the Catch reports. Exit
+                ' Only the first two digits are checked as the month, so "13..." and "00..." are
+                ' rejected. A non-digit there makes CDbl throw, which the Catch reports. Exit
                 ' Sub keeps the slash-free text and leaves e.Cancel false, so focus can still
                 ' leave.
-                If txt_DtCompetencia.Text.Length >= 2 AndAlso CDbl(txt_DtCompetencia.Text.Substring(0, 2)) > 12 Then
+                If txt_DtCompetencia.Text.Length >= 2 AndAlso (CDbl(txt_DtCompetencia.Text.Substring(0, 2)) > 12 OrElse CDbl(txt_DtCompetencia.Text.Substring(0, 2)) < 1) Then
                     Provider_Erro(frm_Principal.ErrorProvider, txt_DtCompetencia, "Mês inválido", ErrorIconAlignment.MiddleLeft)
 
                     Exit Sub
@@ -345,8 +345,8 @@ Partial Public Class frm_Contratos_Gestao_Gerar_Nota_Fiscal
     ''' handling.
     ''' </summary>
     Private Sub dgv_Contratos_CellEndEdit(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgv_Contratos.CellEndEdit
-        Dim Qtd As String = dgv_Contratos.CurrentRow.Cells("NR_QUANTIDADE").Value
-        Dim UND As String = dgv_Contratos.CurrentRow.Cells("VL_UNITARIO").Value
+        Dim Qtd As String = Convert.ToString(dgv_Contratos.CurrentRow.Cells("NR_QUANTIDADE").Value)
+        Dim UND As String = Convert.ToString(dgv_Contratos.CurrentRow.Cells("VL_UNITARIO").Value)
         ' Empty, null or non-numeric cells count as 0, so a bad cell gives a total of 0 instead of
         ' failing in CDbl.
         If Not IsNumeric(Qtd) Then
