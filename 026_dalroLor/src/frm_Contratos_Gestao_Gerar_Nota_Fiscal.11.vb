@@ -453,9 +453,9 @@ Partial Public Class frm_Contratos_Gestao_Gerar_Nota_Fiscal
     End Sub
 
     Private Sub cmb_Forma_Faturamento_SelectedValueChanged(sender As Object, e As EventArgs) Handles cmb_Forma_Faturamento.SelectedValueChanged
-        ' SelectedValueChanged also fires when the value is set from code, and it sends TAB then
-        ' as well.
-        SendKeys.Send("{TAB}")
+        ' SelectedValueChanged also fires when the value is set from code or while the list is
+        ' open, so TAB is sent only for a change made in the focused, closed box.
+        If cmb_Forma_Faturamento.Focused AndAlso Not cmb_Forma_Faturamento.DroppedDown Then SendKeys.Send("{TAB}")
     End Sub
 
     Private Sub cmb_Metodo_Agrupamento_DropDownClosed(sender As Object, e As EventArgs) Handles cmb_Metodo_Agrupamento.DropDownClosed
@@ -463,7 +463,7 @@ Partial Public Class frm_Contratos_Gestao_Gerar_Nota_Fiscal
     End Sub
 
     Private Sub cmb_Metodo_Agrupamento_SelectedValueChanger(Sender As Object, e As EventArgs) Handles cmb_Metodo_Agrupamento.SelectedValueChanged
-        SendKeys.Send("{TAB}")
+        If cmb_Metodo_Agrupamento.Focused AndAlso Not cmb_Metodo_Agrupamento.DroppedDown Then SendKeys.Send("{TAB}")
     End Sub
 
     Private Sub cmbOrigemServico_DropDownClosed(sender As Object, e As EventArgs) Handles cmbOrigemServico.DropDownClosed
@@ -471,7 +471,7 @@ Partial Public Class frm_Contratos_Gestao_Gerar_Nota_Fiscal
     End Sub
 
     Private Sub cmbOrigemServico_SelectedValueChanged(sender As Object, e As EventArgs) Handles cmbOrigemServico.SelectedValueChanged
-        SendKeys.Send("{TAB}")
+        If cmbOrigemServico.Focused AndAlso Not cmbOrigemServico.DroppedDown Then SendKeys.Send("{TAB}")
     End Sub
 
     Private Sub btn_Filial_Click(sender As Object, e As EventArgs) Handles btn_Filial.Click
