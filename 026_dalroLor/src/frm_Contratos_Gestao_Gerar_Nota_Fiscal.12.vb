@@ -265,7 +265,10 @@ Partial Public Class frm_Contratos_Gestao_Gerar_Nota_Fiscal
             Rs_Observacao.Open(Query.ToString, Type.Missing, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockPessimistic)
             Query.Clear()
 
-            If Rs_Observacao.RecordCount = 0 Then Return ""
+            If Rs_Observacao.RecordCount = 0 Then
+                Rs_Observacao.Close()
+                Return ""
+            End If
 
             While Not Rs_Observacao.EOF
                 ' Each observation is added with a space in front of it.
@@ -274,9 +277,10 @@ Partial Public Class frm_Contratos_Gestao_Gerar_Nota_Fiscal
             End While
 
             Rs_Observacao.Close()
+            Dim Observacoes As String = QueryComplemento.ToString
             QueryComplemento.Clear()
 
-            Return QueryComplemento.ToString
+            Return Observacoes
 
         Catch ex As Exception
             Call Trata_Erros($"{ex.Message} {vbNewLine} Natureza do Evento: {System.Reflection.MethodBase.GetCurrentMethod().Name}", Me.Name, Nothing)
