@@ -121,7 +121,7 @@ Partial Public Class frm_Contratos_Gestao_Gerar_Nota_Fiscal
                     ' culture. For example, "1;2" becomes "CD_FILIAL = 1 OR CD_FILIAL = 2" after
                     ' the Replace below.
                     Dim Filiais As String = String.Join(";", txt_Filial.Text.Split(";"c).Where(Function(Parte) IsNumeric(Parte)).Select(Function(Parte) CDec(Parte).ToString(CultureInfo.InvariantCulture)))
-                    Filtro_Pesquisa &= " AND CD_CONTRATO IN ( SELECT CD_CONTRATO FROM TBL_CONTRATOS_GESTAO WHERE (CD_FILIAL = " & Replace(Filiais, ";", " OR CD_FILIAL = ") & "))"
+                    If Filiais <> "" Then Filtro_Pesquisa &= " AND CD_CONTRATO IN ( SELECT CD_CONTRATO FROM TBL_CONTRATOS_GESTAO WHERE (CD_FILIAL = " & Replace(Filiais, ";", " OR CD_FILIAL = ") & "))"
                 End If
 
                 If X_Filtrar_Dt_Login_Vl_Variavel_Contrato Then
@@ -451,6 +451,7 @@ Partial Public Class frm_Contratos_Gestao_Gerar_Nota_Fiscal
                 ' starts the WHERE clause. The billing-mode fragment at 402 is then appended after
                 ' it with " AND".
                 Ds_SQL_Select &= Filtro_OS_Agrupada
+                Ds_SQL_Select_Valor_Variavel = "(CD_VALOR_VARIAVEL >= 0)"
                 ' Because this filter contains "CD_ID", the quotation update at 409 is skipped on
                 ' this path.
                 Filtro_Pesquisa = "(CD_ID > 0 )"
