@@ -119,10 +119,9 @@ Partial Public Class frm_Contratos_Gestao_Gerar_Nota_Fiscal
                     Campo_In &= " AND (CD_CLIENTE_NF = " & Cod_Entidade & ")"
                 End If
 
-                ' The range applies only when the final date parses. The initial date must then
-                ' parse too, or CDate throws and the Catch ends the whole run. Dates are sent as
+                ' The range applies only when both dates parse. Dates are sent as
                 ' yyyy-MM-dd so the server reads them the same way in any locale.
-                If IsDate(txt_DtFinal_Emissao.Text) Then
+                If IsDate(txt_DtInicial_Emissao.Text) AndAlso IsDate(txt_DtFinal_Emissao.Text) Then
                     Campo_In &= " AND (DT_EMISSAO_NF BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial_Emissao.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal_Emissao.Text), "yyyy-MM-dd") & "', 102))"
                 End If
 
