@@ -85,11 +85,11 @@ Partial Public Class frm_Contratos_Gestao_Gerar_Nota_Fiscal
             ' Sorting by grouping key, then service list, then service puts equal keys next to
             ' each other, so comparing each row with the previous one is enough to build the
             ' groups.
-            For Each linhaGrid As DataGridViewRow In (From Linha As DataGridViewRow In dgv_Contratos.Rows Where CBool(Linha.Cells("X_GERAR").Value) Order By Linha.Cells(tipoAgrupamento).Value, Linha.Cells("CD_LISTA_SERVICO").Value, Linha.Cells("CD_SERVICO").Value Select Linha)
+            For Each linhaGrid As DataGridViewRow In (From Linha As DataGridViewRow In dgv_Contratos.Rows Where CBool(Linha.Cells("X_GERAR").Value) Order By Linha.Cells(tipoAgrupamento).Value, If(IsDBNull(Linha.Cells("CD_LISTA_SERVICO").Value), 0L, CLng(Linha.Cells("CD_LISTA_SERVICO").Value)), Linha.Cells("CD_SERVICO").Value Select Linha)
                 ' A new invoice group starts when the grouping key changes, or when the service
                 ' list changes, except under "IPM WS", where one invoice may hold several service
                 ' lists.
-                If codigoEntidadeLinha <> linhaGrid.Cells(tipoAgrupamento).Value OrElse (codigoListaServicoLinha <> linhaGrid.Cells("CD_LISTA_SERVICO").Value And nomeSoftwareNfse <> "IPM WS") Then
+                If codigoEntidadeLinha <> linhaGrid.Cells(tipoAgrupamento).Value OrElse (codigoListaServicoLinha <> If(IsDBNull(linhaGrid.Cells("CD_LISTA_SERVICO").Value), 0L, CLng(linhaGrid.Cells("CD_LISTA_SERVICO").Value)) And nomeSoftwareNfse <> "IPM WS") Then
                     codigoLancamento = New List(Of Integer)
                     listaLancamentos.Add(codigoLancamento)
                 End If
@@ -149,7 +149,7 @@ Partial Public Class frm_Contratos_Gestao_Gerar_Nota_Fiscal
         retorno.AppendLine($"WHERE TBL_CONTRATOS_GESTAO.CD_CONTRATO = {codigoContrato}")
         ' TOP 1 keeps only the first row in this order, so with several quotes or value rows one
         ' combination decides every variable.
-        retorno.AppendLine("ORDER BY TBL_FINANCEIRO_MOEDAS_COTACAO.DT_COTACAO,TBL_CONTRATOS_GESTAO.VL_CONTRATO,TBL_CONTRATOS_GESTAO_VALORES_FIXOS.VL_VALOR,TBL_CONTRATOS_GESTAO_VALORES_VARIAVEIS.VL_MATERIAIS DESC	 		 ")
+        retorno.AppendLine("ORDER BY TBL_FINANCEIRO_MOEDAS_COTACAO.DT_COTACAO DESC,TBL_CONTRATOS_GESTAO.VL_CONTRATO,TBL_CONTRATOS_GESTAO_VALORES_FIXOS.VL_VALOR,TBL_CONTRATOS_GESTAO_VALORES_VARIAVEIS.VL_MATERIAIS DESC	 		 ")
 
         retorno.AppendLine("")
         ' Rate precedence: the contract's stored rate, then the contract ratio, then fixed values,
