@@ -281,6 +281,7 @@ Partial Public Class frm_Contratos_Gestao_Gerar_Nota_Fiscal
                 Dim Sql As String = ""
 
                 With Rst_Tabela
+                    Try
                     .ActiveConnection = ConexaoBd.CnBanco
                     .CursorLocation = CursorLocationEnum.adUseClient
 
@@ -305,7 +306,9 @@ Partial Public Class frm_Contratos_Gestao_Gerar_Nota_Fiscal
                         Get_Dados_Padrao_Cliente()
                     End If
 
-                    .Close()
+                    Finally
+                        Call Fechar_Recordset(Rst_Tabela)
+                    End Try
                     Rst_Tabela = Nothing
                 End With
             Else
