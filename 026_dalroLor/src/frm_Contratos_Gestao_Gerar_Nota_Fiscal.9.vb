@@ -41,6 +41,7 @@ Partial Public Class frm_Contratos_Gestao_Gerar_Nota_Fiscal
                         e.Cancel = True
                     Else
                         lbl_Servico.Text = .Fields("DS_SERVICO").Value
+                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Servico, "", ErrorIconAlignment.MiddleLeft)
                     End If
                     .Close()
 
