@@ -310,7 +310,7 @@ Sair:
                 ' maps it back by position, so reordering the designer items changes the meaning
                 ' of stored rows.
                 .Fields("CD_TIPO").Value = cmb_Tipo.SelectedIndex
-                If Not IsDBNull(txt_Moeda_Singular.Text) Then
+                If txt_Moeda_Singular.Text <> "" Then
                     .Fields("DS_FONTE").Value = txt_Moeda_Singular.Text
                 Else
                     .Fields("DS_FONTE").Value = System.DBNull.Value
