@@ -203,7 +203,7 @@ Public Class frm_Contratos_Gestao_Indices_Historicos
             Call Centra_Pesquisa_Sem_Maximizar(frm_Configuracoes_Impressao)
 
             ' lbl_ID.Text is numeric here, as the checks above require.
-            Ds_Formula_Relatorio = "{SEL_CONTRATOS_GESTAO_INDICES_HISTORICOS.CD_INDICE} = " & lbl_ID.Text
+            Ds_Formula_Relatorio = "{SEL_CONTRATOS_GESTAO_INDICES_HISTORICOS.CD_INDICE} = " & Val(ed_Indice.Text)
             Call Centra_Relatorio("rel_Contratos_Gestao_Indices_Historico.lay", "HISTÓRICO DE INDÍCES.", "Relatório de Histórico de Indíces - Contratos", Nothing, "", 0)
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodInfo.GetCurrentMethod.Name, Me.Name)
@@ -662,7 +662,7 @@ Public Class frm_Contratos_Gestao_Indices_Historicos
                 ' and not through this recordset.
                 .CursorLocation = 3
 
-                ssql = "SELECT * FROM DBO.TBL_CONTRATOS_GESTAO_INDICES_HISTORICOS WHERE (CD_INDICE = " & Val(ed_Indice.Text) & ")"
+                ssql = "SELECT * FROM DBO.TBL_CONTRATOS_GESTAO_INDICES_HISTORICOS WHERE (CD_INDICE = " & Val(ed_Indice.Text) & ") ORDER BY CD_ITEM"
 
                 Call Abrir_RecordSet(MethodInfo.GetCurrentMethod.Name, Me.Name, 0, TbContratos_Gestao_Indices_Historicos, ssql)
                 ssql = String.Empty
