@@ -286,7 +286,9 @@ Partial Public Class frm_Contratos_Gestao_Valores_Fixos
                     Next
                     ' Removes the last 4 characters, the trailing " OR ", so the example above
                     ' ends at "= 9".
-                    Ds_Formula_Relatorio = Mid(Ds_Formula_Relatorio, 1, Len(Ds_Formula_Relatorio) - 4)
+                    If Trim(Ds_Formula_Relatorio) <> "" Then
+                        Ds_Formula_Relatorio = Mid(Ds_Formula_Relatorio, 1, Len(Ds_Formula_Relatorio) - 4)
+                    End If
                 Case Is = 2 ' Imprime os registros selecionados.
                     '
                     ' CONSTRÓI A CONDIÇÃO PARA SELEÇÃO ATRAVÉS DO CÓDIGO DE EMPRESA COM LINHAS SELECIONADAS NO GRID.
@@ -403,9 +405,11 @@ Partial Public Class frm_Contratos_Gestao_Valores_Fixos
             Dim nrPadraoVlTotalContratos As String = Busca_Campo_Tabela("", "", "NR_PADRAO_VL_TOTAL_CONTRATOS", "TBL_NOTAS_FATURAMENTO_CONFIGURACOES", "CD_EMPRESA = " & Codigo_Empresa & " AND CD_FILIAL = " & Codigo_Filial, "", "")
 
             ' The contract header total is recalculated only after the delete and the grid reload.
-            ' It reads the contract code from frm_Contratos_Gestao.txt_Codigo, which must hold a
-            ' number or the conversion throws and the handler below reports it.
-            Me._contratosServico.RecalcularValorContratoCabecalho(System.Convert.ToInt64(frm_Contratos_Gestao.txt_Codigo.Text), nrPadraoVlTotalContratos)
+            ' It reads the contract code from txt_Contrato on this screen and is skipped when that
+            ' field does not hold a number.
+            If IsNumeric(Me.txt_Contrato.Text) Then
+                Me._contratosServico.RecalcularValorContratoCabecalho(System.Convert.ToInt64(Me.txt_Contrato.Text), nrPadraoVlTotalContratos)
+            End If
 
             ' Leaves the screen ready for a new entry after the delete or the discard.
             Call Novo(2)
