@@ -65,7 +65,7 @@ Partial Public Class frm_Contratos_Gestao_Valores_Fixos
                 ' A nonzero stored total is shown as is. Otherwise the total is unit value times
                 ' quantity, e.g. 12.50 × 4 = 50.00. This must stay after the unit value and
                 ' quantity are filled above.
-                txtVlTotalServico.Text = If(CBool(.Fields("VL_TOTAL_SERVICO").Value), .Fields("VL_TOTAL_SERVICO").Value, CDbl(txt_VlUnitario.Text) * CDbl(txt_NrQuantidade.Text))
+                txtVlTotalServico.Text = If(IsNumeric(.Fields("VL_TOTAL_SERVICO").Value) AndAlso CDbl(.Fields("VL_TOTAL_SERVICO").Value) <> 0, .Fields("VL_TOTAL_SERVICO").Value, If(IsNumeric(txt_VlUnitario.Text) AndAlso IsNumeric(txt_NrQuantidade.Text), CDbl(txt_VlUnitario.Text) * CDbl(txt_NrQuantidade.Text), 0))
 
                 ' Indexes 0 to 11 map January to December, so clb_Periodo must list its twelve
                 ' items in that order.
@@ -83,7 +83,7 @@ Partial Public Class frm_Contratos_Gestao_Valores_Fixos
                 If .Fields("X_PERIODO_DEZEMBRO").Value = True Then clb_Periodo.SetItemChecked(11, True)
 
                 If Not IsDBNull(.Fields("CD_VENDEDOR").Value) Then txt_Vendedor.Text = .Fields("CD_VENDEDOR").Value
-                If Not IsDBNull(.Fields("CD_VENDEDOR").Value) Then lbl_Vendedor.Text = .Fields("DS_VENDEDOR").Value
+                If Not IsDBNull(.Fields("CD_VENDEDOR").Value) AndAlso Not IsDBNull(.Fields("DS_VENDEDOR").Value) Then lbl_Vendedor.Text = .Fields("DS_VENDEDOR").Value
 
                 If Not IsDBNull(.Fields("DS_CODIGO_AUXILIAR").Value) Then txt_Codigo_Auxiliar.Text = .Fields("DS_CODIGO_AUXILIAR").Value
 
