@@ -331,7 +331,7 @@ Partial Public Class frm_Contratos_Gestao_Valores_Fixos
 
             ' The error is cleared only for a value above zero; a zero value leaves any earlier
             ' error in place.
-            If CDbl(txt_VlUnitario.Text) > 0 Then
+            If IsNumeric(txt_VlUnitario.Text) AndAlso CDbl(txt_VlUnitario.Text) > 0 Then
                 Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_VlUnitario, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
             End If
 
@@ -395,7 +395,7 @@ Partial Public Class frm_Contratos_Gestao_Valores_Fixos
                 Exit Sub
             End If
 
-            If CDbl(txt_NrQuantidade.Text) > 0 Then
+            If IsNumeric(txt_NrQuantidade.Text) AndAlso CDbl(txt_NrQuantidade.Text) > 0 Then
                 Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_NrQuantidade, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
             End If
 
