@@ -22,7 +22,7 @@ Partial Public Class frm_Contratos_Gestao_Valores_Fixos
 
                 Dim sSQL As String
 
-                Dim material = _contratosServico.BuscarServicoContratado(CType(txt_Servico.Text, Integer), CType(txt_Contrato.Text, Integer))
+                Dim material = If(IsNumeric(txt_Contrato.Text), _contratosServico.BuscarServicoContratado(CType(txt_Servico.Text, Integer), CType(txt_Contrato.Text, Integer)), Nothing)
                 If material IsNot Nothing Then
                     With material
                         lbl_Servico.Text = CType(.Descricao, String)
@@ -52,6 +52,7 @@ Partial Public Class frm_Contratos_Gestao_Valores_Fixos
                                         sSQL)
                         sSQL = String.Empty
 
+                        Try
                         If .RecordCount = 0 Then
                             Provider_Erro(frm_Principal.ErrorProvider, txt_Servico, "Nenhum Registro com este Código.")
                             lbl_Servico.Text = ""
@@ -61,7 +62,9 @@ Partial Public Class frm_Contratos_Gestao_Valores_Fixos
                             Formata_Campos()
                             Provider_Erro(frm_Principal.ErrorProvider, txt_Servico)
                         End If
-                        .Close()
+                        Finally
+                        Call Fechar_Recordset(bd)
+                        End Try
                     End With : bd = Nothing
                 End If
             Else
