@@ -58,7 +58,7 @@ Partial Public Class frm_Contratos_Gestao_Valores_Variaveis
                 If IsNumeric(.Fields("CD_OBRA").Value) Then txt_Obra.Text = .Fields("CD_OBRA").Value
                 ' A nonzero stored VL_TOTAL_SERVICO is shown as it is. A zero total falls back to
                 ' unit price times quantity, so 12.50 × 4 shows 50.00.
-                txtVlTotalServico.Text = If(.Fields("VL_TOTAL_SERVICO").Value, .Fields("VL_TOTAL_SERVICO").Value, .Fields("VL_UNITARIO").Value * .Fields("NR_QUANTIDADE").Value)
+                txtVlTotalServico.Text = If(IsNumeric(.Fields("VL_TOTAL_SERVICO").Value) AndAlso CDec(.Fields("VL_TOTAL_SERVICO").Value) <> 0, .Fields("VL_TOTAL_SERVICO").Value, If(IsNumeric(.Fields("VL_UNITARIO").Value) AndAlso IsNumeric(.Fields("NR_QUANTIDADE").Value), .Fields("VL_UNITARIO").Value * .Fields("NR_QUANTIDADE").Value, 0))
                 If Not IsDBNull(.Fields("DS_OBS").Value) Then txt_OBS.Text = .Fields("DS_OBS").Value
                 If Not IsDBNull(.Fields("DS_REFERENTE").Value) Then txt_Referente.Text = .Fields("DS_REFERENTE").Value
                 If Not IsDBNull(.Fields("NR_CONTRATO").Value) Then txt_NrContrato.Text = .Fields("NR_CONTRATO").Value
