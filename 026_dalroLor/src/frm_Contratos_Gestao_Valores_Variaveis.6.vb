@@ -10,7 +10,7 @@ Imports dalroLor.Variaveis
 Partial Public Class frm_Contratos_Gestao_Valores_Variaveis
     Inherits System.Windows.Forms.Form
 
-    Private Sub txt_DtInicial_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_DtLancamento.Validating, txt_DtInicial.Validating
+    Private Sub txt_DtInicial_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_DtInicial.Validating
         Try
             If txt_DtInicial.Text = "" Then
                 Provider_Erro(frm_Principal.ErrorProvider, txt_DtInicial, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
