@@ -141,6 +141,7 @@ Partial Public Class frm_Contratos_Gestao_Valores_Variaveis
                 Str_Sql = ""
 
                 ' No match cancels validation, so focus stays in the contract field.
+                Try
                 If CBool(Rst_Pesq.RecordCount) = False Then
                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_Contrato, "Nenhum Regisro com este Código", ErrorIconAlignment.MiddleLeft)
                     e.Cancel = True
@@ -150,8 +151,10 @@ Partial Public Class frm_Contratos_Gestao_Valores_Variaveis
                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_Contrato, "", ErrorIconAlignment.MiddleLeft)
                 End If
 
-                Rst_Pesq.Close()
-                Rst_Pesq = Nothing
+                Finally
+                    Call Fechar_Recordset(Rst_Pesq)
+                    Rst_Pesq = Nothing
+                End Try
             Else
                 ' Non-numeric text only clears the party name and the error icon, and does not
                 ' cancel.
