@@ -69,7 +69,7 @@ Partial Public Class frm_Contratos_Manutencao
 
             ' Filtro Entidade
             If Trim(Me.txt_Entidade.Text) <> "" AndAlso Me.txt_Entidade.Text.Split(";"c).All(Function(p) IsNumeric(p)) Then
-                FiltroGrid.Append(String.Format(" AND (E.CD_ENTIDADE = {0})", Replace(Me.txt_Entidade.Text, ";", " OR CD_ENTIDADE = ")))
+                FiltroGrid.Append(String.Format(" AND (E.CD_ENTIDADE = {0})", Replace(Me.txt_Entidade.Text, ";", " OR E.CD_ENTIDADE = ")))
             End If
 
             ' Filtre Mes de Reajuste
@@ -102,10 +102,9 @@ Partial Public Class frm_Contratos_Manutencao
             End If
 
             'Filtro Data Inicio Contrato
-            If IsDate(Me.txt_DtEmissao_Final.Text) Then
-                ' Only the final date is tested, but the initial date is converted too and must
-                ' also hold a valid date. Dates are sent as yyyy-MM-dd so the server does not
-                ' depend on the client's regional format.
+            If IsDate(Me.txt_DtEmissao_Final.Text) AndAlso IsDate(Me.txt_DtEmissao_Inicial.Text) Then
+                ' The filter applies only when both dates hold a valid date. Dates are sent as
+                ' yyyy-MM-dd so the server does not depend on the client's regional format.
                 FiltroGrid.Append(String.Format(" AND (C.DT_INICIO BETWEEN CONVERT(DATETIME, '{0}', 102) AND CONVERT(DATETIME, '{1}', 102))", Format(CDate(Me.txt_DtEmissao_Inicial.Text), "yyyy-MM-dd"), Format(CDate(Me.txt_DtEmissao_Final.Text), "yyyy-MM-dd")))
             End If
 
@@ -145,10 +144,10 @@ Partial Public Class frm_Contratos_Manutencao
 
         Dim tipoAjuste = Me.cmb_TipoAjuste.SelectedIndex
         Dim formaAjuste = Me.cmb_FormaAjuste.SelectedIndex
-        Dim valor As Double = If(String.IsNullOrEmpty(Me.txt_Valor.Text), 0.0, CDbl(Me.txt_Valor.Text))
+        Dim valor As Double = If(IsNumeric(Me.txt_Valor.Text), CDbl(Me.txt_Valor.Text), 0.0)
 
         ' Calcula automaticamente o valor reajustado conforme o tipo e a forma de ajuste
-        If Me.dgvHorasContrato.Columns(e.ColumnIndex).Name = "vlReajustado" AndAlso Not (String.IsNullOrEmpty(Me.txt_Valor.Text) OrElse CDbl(Me.txt_Valor.Text) <= 0) Then
+        If Me.dgvHorasContrato.Columns(e.ColumnIndex).Name = "vlReajustado" AndAlso valor > 0 Then
 
             For x = 0 To Me.dgvHorasContrato.RowCount - 1
 
@@ -227,9 +226,8 @@ Partial Public Class frm_Contratos_Manutencao
             ' later clause can start with AND.
             Filtro = " (CD_CONTRATO > 0) "
 
-            If IsDate(Me.txt_DtEmissao_Final.Text) Then
-                ' As in the hours search, the initial date must also be valid whenever the final
-                ' date is.
+            If IsDate(Me.txt_DtEmissao_Final.Text) AndAlso IsDate(Me.txt_DtEmissao_Inicial.Text) Then
+                ' As in the hours search, the filter applies only when both dates are valid.
                 Filtro += " AND (DT_INICIO BETWEEN CONVERT(DATETIME, '" & (Format(CDate(Me.txt_DtEmissao_Inicial.Text), "yyyy-MM-dd")) & "', 102)" &
                                                 " AND CONVERT(DATETIME, '" & (Format(CDate(Me.txt_DtEmissao_Final.Text), "yyyy-MM-dd")) & "', 102))"
             End If
