@@ -210,7 +210,7 @@ Partial Public Class frm_Contratos_Manutencao
             x_Rs = Get_Configuracoes_Filial()
             If x_Rs.Tables.Count > 0 Then
                 If x_Rs.Tables(0).Rows.Count > 0 Then
-                    If IsNumeric(x_Rs.Tables(0).Rows(0).Item("CD_HISTORICO_ADIANTAMENTO_CLIENTE").ToString) Then
+                    If IsNumeric(x_Rs.Tables(0).Rows(0).Item("NR_CASAS_DECIMAIS_VALOR_UNITARIO").ToString) Then
                         Me.Numero_Casas_Decimais_Vl_Unitario = x_Rs.Tables(0).Rows(0).Item("NR_CASAS_DECIMAIS_VALOR_UNITARIO").ToString
                     End If
                 End If
@@ -416,6 +416,7 @@ Partial Public Class frm_Contratos_Manutencao
 
     Private Sub txt_DtEmissao_Inicial_Validating(sender As System.Object, e As System.ComponentModel.CancelEventArgs) Handles txt_DtEmissao_Inicial.Validating, txtPeriodoAtualizacao.Validating
         Try
+            If sender IsNot txt_DtEmissao_Inicial Then Exit Sub
             ' A valid initial date is copied into the final date, replacing any final date already
             ' typed. Clearing the initial date also clears the final one.
             If Trim(txt_DtEmissao_Inicial.Text) <> "" Then
@@ -462,7 +463,7 @@ Partial Public Class frm_Contratos_Manutencao
 
                 ' A final date before the initial date only shows an error icon. Validation is not
                 ' cancelled, so focus can still leave the box.
-                If CDate(txt_DtEmissao_Final.Text) < CDate(txt_DtEmissao_Inicial.Text) Then
+                If IsDate(txt_DtEmissao_Inicial.Text) AndAlso CDate(txt_DtEmissao_Final.Text) < CDate(txt_DtEmissao_Inicial.Text) Then
                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_DtEmissao_Final, "A Data de Emissão Final deve ser Maior que a Data de Emissão Inicial.", ErrorIconAlignment.MiddleLeft)
                 Else
                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_DtEmissao_Inicial, "", ErrorIconAlignment.MiddleLeft)
