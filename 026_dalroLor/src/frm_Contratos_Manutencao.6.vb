@@ -218,8 +218,8 @@ Partial Public Class frm_Contratos_Manutencao
                                                         "'" & CnBanco_Log.DefaultDatabase & "', " &
                                                         "GETDATE(), " &
                                                         "'VL_VALOR'," &
-                                                        "'" & CDbl(dgv_Nota.Rows(lxz).Cells("VL_SERVICO").Value) & "'," &
-                                                        "'" & CDbl(dgv_Nota.Rows(lxz).Cells("VL_SERVICO_ATUALIZADO").Value) & "', " &
+                                                        "'" & CDbl(dgv_Nota.Rows(lxz).Cells("VL_SERVICO_ATUALIZADO").Value) & "'," &
+                                                        "'" & CDbl(dgv_Nota.Rows(lxz).Cells("VL_SERVICO").Value) & "', " &
                                                         "'TBL_CONTRATOS_GESTAO_VALORES_FIXOS', " &
                                                         "'" & Replace(frm_Principal.st_Usuario.Text, "'", "''") & "')")
                                 Catch ex As System.Exception
@@ -280,8 +280,8 @@ Partial Public Class frm_Contratos_Manutencao
                                                         "'" & CnBanco_Log.DefaultDatabase & "', " &
                                                         "GETDATE(), " &
                                                         "'VL_VALOR'," &
-                                                        "'" & CDbl(dgv_Nota.Rows(lxz).Cells("VL_SERVICO").Value) & "'," &
-                                                        "'" & CDbl(dgv_Nota.Rows(lxz).Cells("VL_SERVICO_ATUALIZADO").Value) & "', " &
+                                                        "'" & CDbl(dgv_Nota.Rows(lxz).Cells("VL_SERVICO_ATUALIZADO").Value) & "'," &
+                                                        "'" & CDbl(dgv_Nota.Rows(lxz).Cells("VL_SERVICO").Value) & "', " &
                                                         "'TBL_CONTRATOS_GESTAO_VALORES_VARIAVEIS', " &
                                                         "'" & Replace(frm_Principal.st_Usuario.Text, "'", "''") & "')")
                                 Catch ex As System.Exception
