@@ -9,6 +9,11 @@ Partial Public Class frm_Contratos_Manutencao
     ''' all with the chosen payment method and account.
     ''' </summary>
     Private Sub btn_Gerar_Ordem_Servico_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Gerar_Ordem_Servico.Click
+        Dim rsOS_Contratos As Recordset = Nothing
+        Dim rsValorFixo As ADODB.RecordsetClass = Nothing
+        Dim rsValorVariavel As ADODB.RecordsetClass = Nothing
+        Dim rsOS_Equipamentos As ADODB.RecordsetClass = Nothing
+        Dim blnLoading As Boolean = False
         Try
             '----> Validações .NET
             '------------------------------------------------------------------------------------------------------------------
@@ -108,7 +113,7 @@ Partial Public Class frm_Contratos_Manutencao
 
             '----> Pesquisa os Contratos vinculados a OS.
             '------------------------------------------------------------------------------------------
-            Dim rsOS_Contratos As New Recordset
+            rsOS_Contratos = New Recordset
             With rsOS_Contratos
                 .ActiveConnection = CnBanco
                 ' A client-side cursor is needed for RecordCount to hold the real row count. With
@@ -127,6 +132,7 @@ Partial Public Class frm_Contratos_Manutencao
             '----> Inicializa o loading
             '---------------------------------------------------------------------------------------------------------
             Loading_Inicia(False)
+            blnLoading = True
 
             '----> Caso tenha contratos na base, vai iterar os mesmos
             '------------------------------------------------------------------------------------------------------------------------------------------------------
@@ -165,7 +171,7 @@ Partial Public Class frm_Contratos_Manutencao
                                                      "CD_EQUIPAMENTO, DS_EQUIPAMENTO, DT_CADASTRO, DT_ATUALIZACAO, CD_CLIENTE,      CD_CARTEIRA,                  CD_FORMA_PAGAMENTO,      " & _
                                                      "DT_EMISSAO,                                 DT_LANCAMENTO,                              DS_CLIENTE,  DS_OBS, CD_CONTRATO, VL_COTACAO)" & _
                                                      "SELECT							   CD_EMPRESA, CD_FILIAL, " & Codigo_Usuario & " , " & Codigo_Usuario & ", " & stStatusOS & ", " & _
-                                                     IIf(Trim(stStatusSituacao) <> "", stStatusSituacao, "NULL") & ",     NULL,          'NULL',          GETDATE(),   GETDATE(),      CD_ENTIDADE, ?, " & _
+                                                     IIf(Trim(stStatusSituacao) <> "", stStatusSituacao, "NULL") & ",     NULL,          NULL,          GETDATE(),   GETDATE(),      CD_ENTIDADE, ?, " & _
                                                      "?, DATEADD(dd, 0, DATEDIFF(dd, 0, GETDATE())), DATEADD(dd, 0, DATEDIFF(dd, 0, GETDATE())), DS_ENTIDADE, DS_OBS, CD_CONTRATO,      1 " & _
                                                      "        FROM DBO.SEL_CONTRATOS_GESTAO WHERE CD_CONTRATO = " & CD_CONTRATO)
                     ' CInt relies on the IsNumeric check done at the start. A decimal entry is
@@ -203,7 +209,7 @@ Partial Public Class frm_Contratos_Manutencao
                     ' give items 1 to 5.
                     ovItemOrdemServico = 1
                     '=============================================================================================================
-                    Dim rsValorFixo As New ADODB.RecordsetClass
+                    rsValorFixo = New ADODB.RecordsetClass
                     frm_Principal.st_Status.Text = "Aguarde... Pesquisando Valores Fixos."
                     Application.DoEvents()
 
@@ -243,7 +249,7 @@ Partial Public Class frm_Contratos_Manutencao
                     rsValorFixo = Nothing
 
                     '=============================================================================================================
-                    Dim rsValorVariavel As New ADODB.RecordsetClass
+                    rsValorVariavel = New ADODB.RecordsetClass
                     frm_Principal.st_Status.Text = "Aguarde... Pesquisando Valores Variáveis."
                     Application.DoEvents()
 
@@ -286,7 +292,7 @@ Partial Public Class frm_Contratos_Manutencao
 
                     If X_GERAR_EQUIPAMENTOS_ORDEM_SERVICO_CONTRATO Then
 
-                        Dim rsOS_Equipamentos As New ADODB.RecordsetClass
+                        rsOS_Equipamentos = New ADODB.RecordsetClass
                         frm_Principal.st_Status.Text = "Aguarde... Pesquisando Valores Variáveis."
                         Application.DoEvents()
 
@@ -333,7 +339,10 @@ Partial Public Class frm_Contratos_Manutencao
 
                     ' The order code is added to the final list only after its transaction
                     ' commits.
-                    If Not Transacao_Finalizar(Me) Then Exit Sub
+                    If Not Transacao_Finalizar(Me) Then
+                        Transacao_Cancelar(Me)
+                        Exit Sub
+                    End If
 
                     ' Erros collects the codes of the generated orders, separated by spaces, for
                     ' the closing message.
@@ -346,12 +355,13 @@ Partial Public Class frm_Contratos_Manutencao
 
                     '================================================================================
                     '----> Grava MD5 da tabela de itens de serviços gerada
-                    Call GravarMD5(String.Format("CD_ORDEM = {0}", ovOrdemServico), "TBL_ORDEM_SERVICO_SERVICO", "")
+                    Call GravarMD5(String.Format("CD_ORDEM = {0}", ovOrdemServico), "TBL_ORDEM_SERVICO_SERVICOS", "")
                 End While
 
                 MsgBox("ORDENS DE SERVIÇO GERADAS COM SUCESSO: " & vbCrLf & Erros, vbInformation + vbOKOnly, My.Application.Info.Title)
 
                 Loading_Fim(False)
+                blnLoading = False
             End If
 
             rsOS_Contratos.Close()
@@ -366,6 +376,12 @@ Partial Public Class frm_Contratos_Manutencao
             End Try
             Call Trata_Erros(ex.Message & Chr(13) + Chr(10) & _
                       "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+        Finally
+            If blnLoading Then Loading_Fim(False)
+            Fechar_Recordset(rsValorFixo)
+            Fechar_Recordset(rsValorVariavel)
+            Fechar_Recordset(rsOS_Equipamentos)
+            Fechar_Recordset(rsOS_Contratos)
         End Try
     End Sub
 
