@@ -198,7 +198,7 @@ Partial Public Class frm_ControleEntrega
                         If .RecordCount = 0 Then
                             Provider_Erro(frm_Principal.ErrorProvider, txt_Serie, "Nenhuma Série com este Código", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                             e.Cancel = True
-                        Else
+                        ElseIf Not e.Cancel Then
 
                             ' X.Count counts every piece, empty ones too. For example, "5;" splits
                             ' into two pieces and shows the multiple-selection label.
@@ -296,7 +296,7 @@ Partial Public Class frm_ControleEntrega
                         If .RecordCount = 0 Then
                             Provider_Erro(frm_Principal.ErrorProvider, txt_Cliente, "Nenhum Registro com este Código", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                             e.Cancel = True
-                        Else
+                        ElseIf Not e.Cancel Then
 
                             If X.Count > 1 Then
                                 lbl_Cliente.Text = "SELEÇÃO MULTIPLA"
@@ -385,7 +385,7 @@ Partial Public Class frm_ControleEntrega
                         If .RecordCount = 0 Then
                             Provider_Erro(frm_Principal.ErrorProvider, txt_Natureza, "Nenhum Registro com este Código", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                             e.Cancel = True
-                        Else
+                        ElseIf Not e.Cancel Then
 
                             If X.Count > 1 Then
                                 lbl_Natureza.Text = "SELEÇÃO MULTIPLA"
