@@ -29,7 +29,7 @@ Partial Public Class frm_ControleEntrega
                 Provider_Erro(frm_Principal.ErrorProvider, txt_Data_Inicial, "É necessário informar a Data Inicial e a Data Final para continuar", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                 Exit Sub
             ElseIf (Not IsDate(txt_Data_Final.Text)) Then
-                Provider_Erro(frm_Principal.ErrorProvider, txt_Data_Inicial, "É necessário informar a Data Inicial e a Data Final para continuar", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
+                Provider_Erro(frm_Principal.ErrorProvider, txt_Data_Final, "É necessário informar a Data Inicial e a Data Final para continuar", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                 Exit Sub
             End If
 
@@ -245,6 +245,7 @@ Partial Public Class frm_ControleEntrega
             Application.DoEvents()
         Catch ex As Exception
             ' Ends the loading state on failure as well, so the screen is not left waiting.
+            Call Fechar_Recordset(rst)
             Loading_Fim(False)
             Trata_Erros(String.Concat(ex.Message, vbNewLine, "Natureza do Evento: ", System.Reflection.MethodBase.GetCurrentMethod().Name), Me.Name, Nothing)
         End Try
@@ -280,6 +281,7 @@ Partial Public Class frm_ControleEntrega
     Private Sub dgv_Pesquisa_SelectionChanged(sender As Object, e As System.EventArgs) Handles dgv_Pesquisa.SelectionChanged
         ' Reloads the items of the selected document and refreshes its status cell from
         ' statusEntrega.
+        If dgv_Pesquisa.CurrentRow Is Nothing Then Exit Sub
         BuscarItensEntrega(dgv_Pesquisa.CurrentRow.Cells("colCD_LANCAMENTO").Value, True, CStr(dgv_Pesquisa.CurrentRow.Cells("colORIGEM_LANCAMENTO").Value))
 
         dgv_Pesquisa.CurrentRow.Cells("colSTATUS_ENTREGA").Value = statusEntrega
