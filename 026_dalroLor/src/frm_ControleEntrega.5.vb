@@ -38,7 +38,7 @@ Partial Public Class frm_ControleEntrega
                     Dim codigoPonto As Long
                     If Long.TryParse(ponto.Trim(), codigoPonto) Then pontos.Add(codigoPonto.ToString())
                 Next
-                where &= " AND (CD_PONTO_RETIRADA IN( " & String.Join(",", pontos) & "))"
+                where &= " AND (CD_PONTO_RETIRADA IN( " & If(pontos.Count > 0, String.Join(",", pontos), "NULL") & "))"
             End If
 
             where &= " AND NR_QUANTIDADE > 0"
@@ -79,7 +79,7 @@ Partial Public Class frm_ControleEntrega
                         Try
                             GravarEntregaItensVenda(codigoLancamento, CInt(Funcoes.Busca_Campo_Tabela(String.Empty, Me.Name, "CD_EMPRESA", "TBL_NOTAS_FATURAMENTO", "CD_LANCAMENTO = " & codigoLancamento, "", "")), CInt(Funcoes.Busca_Campo_Tabela(String.Empty, Me.Name, "CD_ENTREGA", "TBL_ENTREGAS", "CD_LANCAMENTO = " & codigoLancamento & " AND DS_ORIGEM = 'Venda'", "", "")), CInt(Funcoes.Busca_Campo_Tabela(String.Empty, Me.Name, "CD_FILIAL", "TBL_NOTAS_FATURAMENTO", "CD_LANCAMENTO = " & codigoLancamento, "", "")))
                         Catch ex As Exception
-
+                            Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
                         End Try
                     End If
 
@@ -87,9 +87,9 @@ Partial Public Class frm_ControleEntrega
 
                     If rs.RecordCount <> Funcoes.Busca_Count("TBL_PDV_ITENS", "CD_PDV = " & codigoLancamento) Then
                         Try
-                            GravarEntregaItensPDV(codigoLancamento, CInt(Funcoes.Busca_Campo_Tabela(String.Empty, Me.Name, "CD_EMPRESA", "TBL_PDV", "CD_PDV = " & codigoLancamento, "", "")), CInt(Funcoes.Busca_Campo_Tabela(String.Empty, Me.Name, "CD_ENTREGA", "TBL_ENTREGAS", "CD_LANCAMENTO = " & codigoLancamento & " AND DS_ORIGEM = 'PDV'", "", "")), CInt(origem))
+                            GravarEntregaItensPDV(codigoLancamento, CInt(Funcoes.Busca_Campo_Tabela(String.Empty, Me.Name, "CD_EMPRESA", "TBL_PDV", "CD_PDV = " & codigoLancamento, "", "")), CInt(Funcoes.Busca_Campo_Tabela(String.Empty, Me.Name, "CD_ENTREGA", "TBL_ENTREGAS", "CD_LANCAMENTO = " & codigoLancamento & " AND DS_ORIGEM = 'PDV'", "", "")), CInt(Funcoes.Busca_Campo_Tabela(String.Empty, Me.Name, "CD_FILIAL", "TBL_PDV", "CD_PDV = " & codigoLancamento, "", "")))
                         Catch ex As Exception
-
+                            Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
                         End Try
                     End If
 
@@ -270,6 +270,7 @@ Partial Public Class frm_ControleEntrega
 
             End If
 
+            Call Fechar_Recordset(rStatus)
             rStatus = Nothing
 
             ' Colouring runs after the grid has been refilled, so new rows get their status
@@ -358,6 +359,7 @@ Partial Public Class frm_ControleEntrega
         End If
 
         If dgv_Pesquisa_Itens.Columns(e.ColumnIndex).Name = "colNR_QUANTIDADE_ENTREGAR" Then
+            If Not dgv_Pesquisa_Itens.IsCurrentCellDirty Then Return
 
             ' Empty input sets an error and reverts the edit. e.Cancel is not set, so focus can
             ' still leave the cell.
@@ -404,7 +406,7 @@ Partial Public Class frm_ControleEntrega
 
                         End If
 
-                        Call ColorirGrid()
+                        Call ColorirGridItens()
 
                         dgv_Pesquisa_Itens.CurrentRow.Cells("colNR_QUANTIDADE_ENTREGUE").Value = dgv_Pesquisa_Itens.CurrentRow.Cells("colNR_QUANTIDADE_ENTREGUE").Value + CDec(e.FormattedValue).ToString("N4")
                         Application.DoEvents()
