@@ -33,11 +33,7 @@ Partial Public Class frm_ControleEntrega
                 ' call, not the previous one.
                 TbEntrega.Close()
 
-                If cdLancamento > 0 Then
-                    SQLAux = "SELECT * FROM DBO.TBL_ENTREGAS WHERE (CD_LANCAMENTO = " & cdLancamento & " AND DS_ORIGEM = '" & Replace(Convert.ToString(dgv_Pesquisa.CurrentRow.Cells("colORIGEM_LANCAMENTO").Value), "'", "''") & "')"
-                Else
-                    SQLAux = "SELECT * FROM DBO.TBL_ENTREGAS WHERE (CD_LANCAMENTO =  AND DS_ORIGEM = '" & Replace(Convert.ToString(dgv_Pesquisa.CurrentRow.Cells("colORIGEM_LANCAMENTO").Value), "'", "''") & "')"
-                End If
+                SQLAux = "SELECT * FROM DBO.TBL_ENTREGAS WHERE (CD_LANCAMENTO = " & cdLancamento & " AND DS_ORIGEM = '" & Replace(Convert.ToString(dgv_Pesquisa.CurrentRow.Cells("colORIGEM_LANCAMENTO").Value), "'", "''") & "')"
 
                 TbEntrega.Open(SQLAux, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
 
@@ -186,8 +182,8 @@ Partial Public Class frm_ControleEntrega
             Call Loading_Fim(False)
             Call Trata_Erros(ex.Message + vbNewLine + "Natureza Do Evento: " + System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             ' Any pending AddNew or edit is discarded when saving fails.
-            TbEntrega.CancelUpdate()
-            TbEntregaItens.CancelUpdate()
+            If TbEntrega.State = ADODB.ObjectStateEnum.adStateOpen Then TbEntrega.CancelUpdate()
+            If TbEntregaItens.State = ADODB.ObjectStateEnum.adStateOpen Then TbEntregaItens.CancelUpdate()
         End Try
     End Sub
 #End Region
