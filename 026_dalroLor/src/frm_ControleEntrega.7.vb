@@ -252,7 +252,7 @@ Partial Public Class frm_ControleEntrega
         ' first, and then nothing changes here.
         If Not dgv_Pesquisa_Itens.CurrentRow.Cells("colSTATUS_ENTREGA_ITEM").Value = "Entrega Pendente" Then
 
-            If Funcoes.Busca_Count("TBL_CARGA_ITENS", $"CD_LANCAMENTO = {dgv_Pesquisa.CurrentRow.Cells("colCD_LANCAMENTO").Value} And CD_ITEM = {dgv_Pesquisa_Itens.CurrentRow.Cells("colCD_ITEM").Value}") > 0 Then
+            If Funcoes.Busca_Count("TBL_CARGA_ITENS", $"CD_LANCAMENTO = {dgv_Pesquisa.CurrentRow.Cells("colCD_LANCAMENTO").Value} And CD_ITEM = {dgv_Pesquisa_Itens.CurrentRow.Cells("colCD_ITEM").Value} AND DS_ORIGEM = '{Convert.ToString(dgv_Pesquisa.CurrentRow.Cells("colORIGEM_LANCAMENTO").Value).Replace("'", "''")}'") > 0 Then
                 MessageBox.Show("O item já está relacionado a uma carga!" & vbCrLf & "Para realizar o cancelamento deste item, remova o mesmo da carga!", My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             End If
@@ -317,7 +317,7 @@ Partial Public Class frm_ControleEntrega
 
         If MessageBox.Show("Deseja voltar a quantidade entregue e o status dos itens para 'Entrega Pendente?'", My.Application.Info.Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
 
-            Dim Cd_Entrega = Funcoes.Busca_Campo_Tabela("", "", "CD_ENTREGA", "TBL_ENTREGAS", $"CD_LANCAMENTO = {dgv_Pesquisa.CurrentRow.Cells("colCD_LANCAMENTO").Value}")
+            Dim Cd_Entrega = Funcoes.Busca_Campo_Tabela("", "", "CD_ENTREGA", "TBL_ENTREGAS", $"CD_LANCAMENTO = {dgv_Pesquisa.CurrentRow.Cells("colCD_LANCAMENTO").Value} AND DS_ORIGEM = '{Convert.ToString(dgv_Pesquisa.CurrentRow.Cells("colORIGEM_LANCAMENTO").Value).Replace("'", "''")}'")
 
             ' Set to pending up front. It is replaced by statusEntrega once the items are reloaded
             ' below.
@@ -329,7 +329,7 @@ Partial Public Class frm_ControleEntrega
                 For i As Integer = 0 To .Rows.Count - 1
                     ' Without a delivery record, no row is reset and nothing is saved. The reload
                     ' below still runs.
-                    If Not Cd_Entrega Is Nothing Then
+                    If Cd_Entrega <> "" Then
 
                         .Rows(i).Cells("colSTATUS_ENTREGA_ITEM").Value = "Entrega Pendente"
                         .Rows(i).Cells("colNR_QUANTIDADE_ENTREGUE").Value = 0
@@ -369,6 +369,8 @@ Partial Public Class frm_ControleEntrega
         ' The cancel option is hidden by default and shown only when the current item is not
         ' pending. This matches the check in the cancel handler.
         CancelarEntregaDoItemToolStripMenuItem.Visible = False
+
+        If dgv_Pesquisa_Itens.CurrentRow Is Nothing Then Exit Sub
 
         If Not dgv_Pesquisa_Itens.CurrentRow.Cells("colSTATUS_ENTREGA_ITEM").Value = "Entrega Pendente" Then
             CancelarEntregaDoItemToolStripMenuItem.Visible = True
