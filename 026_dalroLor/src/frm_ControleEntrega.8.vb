@@ -22,6 +22,7 @@ Partial Public Class frm_ControleEntrega
     ''' </summary>
     Private Sub GravarEntregaVendasPendentes()
 
+        Dim TbVendas As New ADODB.Recordset
         Try
 
             frm_Principal.st_Status.Text = "Aguarde... Iniciando Gravação de entregas das Vendas."
@@ -30,7 +31,6 @@ Partial Public Class frm_ControleEntrega
             Loading_Inicia(False)
 
             Dim sSql As String = ""
-            Dim TbVendas As New ADODB.Recordset
 
             With TbVendas
                 .ActiveConnection = ConexaoBd.CnBanco
@@ -123,8 +123,10 @@ Partial Public Class frm_ControleEntrega
             Call Loading_Fim(False)
             Trata_Erros(ex.Message & vbNewLine & "Natureza Do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             ' Discards any half-filled header or item row so that it is not saved later.
-            Me.TbEntrega.CancelUpdate()
-            Me.TbEntregaItens.CancelUpdate()
+            If Me.TbEntrega.State = ADODB.ObjectStateEnum.adStateOpen Then Me.TbEntrega.CancelUpdate()
+            If Me.TbEntregaItens.State = ADODB.ObjectStateEnum.adStateOpen Then Me.TbEntregaItens.CancelUpdate()
+        Finally
+            Call Fechar_Recordset(TbVendas)
         End Try
 
     End Sub
@@ -198,6 +200,7 @@ Partial Public Class frm_ControleEntrega
 
                 Next
             End If
+            tbVendas.Close()
 
             Application.DoEvents()
 
@@ -215,6 +218,7 @@ Partial Public Class frm_ControleEntrega
     ''' </summary>
     Private Sub GravarEntregaPDVPendentes()
 
+        Dim TbPdv As New ADODB.Recordset
         Try
 
             frm_Principal.st_Status.Text = "Aguarde... Iniciando Gravação de entregas de PDV."
@@ -223,7 +227,6 @@ Partial Public Class frm_ControleEntrega
             Loading_Inicia(False)
 
             Dim sSql As String = ""
-            Dim TbPdv As New ADODB.Recordset
 
             With TbPdv
                 .ActiveConnection = ConexaoBd.CnBanco
@@ -306,6 +309,8 @@ Partial Public Class frm_ControleEntrega
             Trata_Erros(ex.Message & vbNewLine & "Natureza Do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Me.TbEntrega.CancelUpdate()
             Me.TbEntregaItens.CancelUpdate()
+        Finally
+            Call Fechar_Recordset(TbPdv)
         End Try
 
     End Sub
