@@ -514,6 +514,8 @@ Public Class frm_Contabil_Historicos
                 End If
             End With
 
+            Loading_Fim()
+
             'carrega valor atual do objeto atual para evitar erro em cancelamento de edição sem alterar dados
             If Me.ActiveControl IsNot Nothing Then
                 txt_DescCampo = Me.ActiveControl.Text
