@@ -635,6 +635,7 @@ Public Class frm_Contabil_Lancamentos_CTB
                     End If
                 End If
             End With
+            Call Loading_Fim(False)
             Call MontarInformacaoHistorico(idLancamento)
             ' Storing the focused control's loaded text lets the Validating handlers that compare
             ' against txt_DescCampo skip a repeat lookup for a value that came from the database.
@@ -1195,7 +1196,7 @@ Public Class frm_Contabil_Lancamentos_CTB
         Try
             ' This only clears the error for a positive value. The zero-value error is raised by
             ' Gravar.
-            If txt_VlLancamento.Text > 0 Then
+            If IsNumeric(txt_VlLancamento.Text) AndAlso txt_VlLancamento.Text > 0 Then
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_VlLancamento, "", ErrorIconAlignment.MiddleLeft)
             End If
             Call Formata_Campos()
