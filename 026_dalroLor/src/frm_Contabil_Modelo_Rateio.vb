@@ -378,7 +378,7 @@ Public Class frm_Contabil_Modelo_Rateio
     Private Sub CopiarRegistro()
 
         Try
-            If (Not IsNumeric(txt_Codigo.Text)) Then
+            If (Not IsNumeric(lbl_Cod.Text)) Then
                 MsgBox("Nenhum Registro Carregado.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                 Exit Sub
             End If
@@ -400,7 +400,7 @@ Public Class frm_Contabil_Modelo_Rateio
 
             ConexaoBd.CnBanco.Execute("INSERT INTO DBO.TBL_CONTABIL_MODELO_RATEIO (DS_MODELO                   , CD_USUARIO                    , CD_USUARIOAT                  ,  DT_CADASTRO                                         , DT_ATUALIZACAO                                       , X_ATIVO)" &
                                        String.Format("VALUES ('{0}', {1}, {2}, CAST('{3}' AS DATE), CAST('{4}' AS DATE), {5})",
-                                                     Replace(registro.Descricao, "'", "''"), registro.CodigoUsuario, registro.CodigoUsuario, DateTime.Now.ToString("yyyyMMdd"), DateTime.Now.ToString("yyyyMMdd"),
+                                                     Replace(registro.Descricao, "'", "''"), Codigo_Usuario, Codigo_Usuario, DateTime.Now.ToString("yyyyMMdd"), DateTime.Now.ToString("yyyyMMdd"),
                                                      registro.Ativo
                                                     ))
 
