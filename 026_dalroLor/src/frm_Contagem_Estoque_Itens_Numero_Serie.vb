@@ -158,7 +158,7 @@ Public Class frm_Contagem_Estoque_Itens_Numero_Serie
             End If
 
             ' The result of the pending-error check stands unless a later branch overrides it. The
-            ' No branch clears the provider but does not reset Cancel.
+            ' No branch clears the provider and resets Cancel.
             If (_alterar) Then
 
                 'Encontrou Erro de Validação
@@ -184,6 +184,7 @@ Public Class frm_Contagem_Estoque_Itens_Numero_Serie
                         'Cancela Gravação
                         'Proseguir com o Fechamento do Form
                         frm_Principal.ErrorProvider.Clear()
+                        formClosingEventArgs.Cancel = False
 
                         ' When the MDI parent is closing, this form is disposed explicitly.
                         If (formClosingEventArgs.CloseReason = System.Windows.Forms.CloseReason.MdiFormClosing) Then
@@ -268,9 +269,7 @@ Public Class frm_Contagem_Estoque_Itens_Numero_Serie
 
                         Call Informacao_Tabelas(Me, "TBL_CONTAGEM_ESTOQUE_ITENS_NUMEROS_SERIE", String.Empty)
 
-                    Case Cd_Sair
-
-                    Case Keys.Escape
+                    Case Cd_Sair, Keys.Escape
 
                         prossegue = True
                         Me.Close()
@@ -564,9 +563,9 @@ Public Class frm_Contagem_Estoque_Itens_Numero_Serie
 
             IniciarMensagemStatusBar("Aguarde... Configurando Menu.")
 
-            ' Lacking any one of the three permissions makes the whole form read-only, whatever
+            ' Lacking all three permissions makes the whole form read-only, whatever
             ' action was requested. The Finally block still resets the status after this Exit Sub.
-            If ((Not _incluir) Or (Not _excluir) Or (Not _alterar)) Then
+            If ((Not _incluir) And (Not _excluir) And (Not _alterar)) Then
 
                 'tratar as permissoes aqui
                 Call Habilita_Campo(2, Me)
@@ -791,7 +790,7 @@ Public Class frm_Contagem_Estoque_Itens_Numero_Serie
             Dim bsBusca As New BindingSource
 
             'Começa a Carregar o DATASET com os Números de Série do Item
-            Call Set_Data_Pesquisa($"SELECT * FROM DBO.TBL_CONTAGEM_ESTOQUE_ITENS_NUMEROS_SERIE WHERE (CD_LANCAMENTO = {CLng(ed_Lancamento.Text)}) AND (CD_ITEM_CONTAGEM_ESTOQUE = {CLng(frm_Materiais_Contagem_Estoque_Itens.ed_Item.Text)}) ORDER BY CD_ITEM_CONTAGEM_ESTOQUE",
+            Call Set_Data_Pesquisa($"SELECT * FROM DBO.TBL_CONTAGEM_ESTOQUE_ITENS_NUMEROS_SERIE WHERE (CD_LANCAMENTO = {CLng(ed_Lancamento.Text)}) AND (CD_ITEM_CONTAGEM_ESTOQUE = {CLng(frm_Materiais_Contagem_Estoque_Itens.ed_Item.Text)}) ORDER BY CD_ITEM",
                                    dsConsulta,
                                    "TBL_CONTAGEM_ESTOQUE_ITENS_NUMEROS_SERIE",
                                    0)
@@ -1094,10 +1093,11 @@ Public Class frm_Contagem_Estoque_Itens_Numero_Serie
                 End If
             Else
                 Dim almoxarifado As String = frm_Materiais_Contagem_Estoque_Itens.txt_Almoxarifado.Text
+                Dim filtroSerieAtual As String = If(criarNovaSerie, "", " AND NOT (SERIE.CD_ITEM = " & CLng(lbl_Item.Text) & " AND SERIE.CD_ITEM_CONTAGEM_ESTOQUE = " & CLng(frm_Materiais_Contagem_Estoque_Itens.ed_Item.Text) & ")")
 
                 ' In exit mode the serial must appear in the stock query for this product,
-                ' warehouse, company and branch, and must not already be in this launch.
-                If (Busca_Count("TBL_CONTAGEM_ESTOQUE_ITENS_NUMEROS_SERIE AS SERIE INNER JOIN TBL_MATERIAIS_CONTAGEM_ESTOQUE AS CABECALHO ON SERIE.CD_LANCAMENTO = CABECALHO.CD_LANCAMENTO", $"SERIE.DS_NR_SERIE = '{serieConsulta}' AND CABECALHO.CD_LANCAMENTO = {lancamentoConsulta}") > 0) OrElse
+                ' warehouse, company and branch, and must not already be in this launch on another record.
+                If (Busca_Count("TBL_CONTAGEM_ESTOQUE_ITENS_NUMEROS_SERIE AS SERIE INNER JOIN TBL_MATERIAIS_CONTAGEM_ESTOQUE AS CABECALHO ON SERIE.CD_LANCAMENTO = CABECALHO.CD_LANCAMENTO", $"SERIE.DS_NR_SERIE = '{serieConsulta}' AND CABECALHO.CD_LANCAMENTO = {lancamentoConsulta}{filtroSerieAtual}") > 0) OrElse
                     RepositorioBaseEmpresarial.ObterInstancia.BuscarTodosPorQuery($"{_estoqueRepositorio.ObterQueryEstoqueNumeroSerieArmamento(CInt(ed_Produto.Text), almoxarifado, Codigo_Empresa, Codigo_Filial, serieConsulta)}").Count = 0 Then
 
                     MsgBox("Nº SÉRIE INFORMADA INEXISTENTE OU JÁ INFORMADA NESTE LANÇAMENTO!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
@@ -1146,10 +1146,11 @@ Public Class frm_Contagem_Estoque_Itens_Numero_Serie
                 _contexto.Inserir(seriesVm)
             Else
 
-                ' The record is matched by launch and item number. First() throws when nothing
+                ' The record is matched by launch, counted item and item number. First() throws when nothing
                 ' matches, and the outer Try reports the error.
                 Dim serieVm = _contexto.BuscarTodosRegistros(Of ContagemEstoqueItemNumeroSerie) _
                       (Function(x) x.CodigoLancamento = CDbl(frm_Materiais_Contagem_Estoque_Itens.ed_Lancamento.Text) AndAlso
+                                x.CodigoItemContagemEstoque = CDbl(frm_Materiais_Contagem_Estoque_Itens.ed_Item.Text) AndAlso
                                 x.CodigoItem = CDbl(lbl_Item.Text)).First()
                 serieVm.CodigoUsuarioAtualizou = Codigo_Usuario
                 serieVm.DescricaoObs = txt_OBS.Text
@@ -1264,6 +1265,8 @@ Public Class frm_Contagem_Estoque_Itens_Numero_Serie
 
             lbl_UsuarioAt.Text = _contexto.BuscarTodosRegistros(Of Usuario) _
             (Function(x) x.Codigo = Convert.ToInt32(rsConsulta.Fields("CD_USUARIOAT").Value)).First().NomeUsuario
+
+            rsConsulta.Close()
 
             Call CarregarCabecalho()
             Call Carrega_Grid_Itens()
