@@ -749,7 +749,7 @@ Public Class frm_Contagem_Estoque_Itens_Numero_Serie
 
             Dim lancamento As Long = CLng(ed_Lancamento.Text)
 
-            IniciarRecordSet(rsConsulta, $"SELECT * FROM DBO.TBL_CONTAGEM_ESTOQUE_ITENS_NUMEROS_SERIE WHERE (CD_LANCAMENTO = {lancamento}) AND (CD_ITEM_CONTAGEM_ESTOQUE = {CLng(frm_Materiais_Contagem_Estoque_Itens.ed_Item.Text)})")
+            IniciarRecordSet(rsConsulta, $"SELECT * FROM DBO.TBL_CONTAGEM_ESTOQUE_ITENS_NUMEROS_SERIE WHERE (CD_LANCAMENTO = {lancamento}) AND (CD_ITEM_CONTAGEM_ESTOQUE = {CLng(frm_Materiais_Contagem_Estoque_Itens.ed_Item.Text)}) ORDER BY CD_ITEM")
 
             ' With a client-side cursor, RecordCount is exact, so zero rows skips the loop and
             ' MoveFirst is never called on an empty set.
