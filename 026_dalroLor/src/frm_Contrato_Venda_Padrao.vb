@@ -506,7 +506,10 @@ Public Class frm_Contrato_Venda_Padrao
                 If btn_Novo.Enabled = False Then Exit Sub
                 ' Editing in progress: the user may save before the screen is cleared.
                 If btn_Editar.Enabled = False Then
-                    If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then Call Gravar(0)
+                    If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then
+                        Call Gravar(0)
+                        If btn_Salvar.Enabled Then Exit Sub
+                    End If
                 End If
             End If
             ' Used after a delete, so the recordset no longer holds the removed row.
