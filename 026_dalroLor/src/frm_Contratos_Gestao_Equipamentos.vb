@@ -709,6 +709,7 @@ Public Class frm_Contratos_Gestao_Equipamentos
             Select Case frm_Nome
                 Case "CHAMOU_CADASTRO"
                     If Codigo_Pesquisado > 0 Then
+                        Call Alinha_Header()
                         Call Localizar()
                         Exit Sub
                     End If
