@@ -379,7 +379,7 @@ Public Class frm_Contratos_Gestao_Equipamentos
             With TbOrdem_ServicoItens
                 ' Discards the pending AddNew or field edits so that a failed save leaves nothing
                 ' half-written in the recordset buffer.
-                .CancelUpdate()
+                If .State = 1 AndAlso Not .BOF AndAlso Not .EOF Then .CancelUpdate()
             End With
             Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
