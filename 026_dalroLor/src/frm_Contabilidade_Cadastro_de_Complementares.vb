@@ -395,6 +395,7 @@ Public Class frm_Contabilidade_Cadastro_de_Complementares
                 If IsDBNull(.Fields("DS_LOGINAT").Value) = False Then lbl_UsuarioAt.Text = .Fields("DS_LOGINAT").Value
                 If IsDBNull(.Fields("DS_ESTADO").Value) = False Then lbl_UF.Text = .Fields("DS_ESTADO").Value
             End With
+            Call Loading_Fim(False)
             '-------------------------------------------------------------------------------------------------------------------------------------------------------------------------------------
             If Not Me.ActiveControl Is Nothing Then txt_DescCampo = Me.ActiveControl.Text
             '-------------------------------------------------------------------------------------------------------------------------------------------------------------------------------------
