@@ -332,6 +332,7 @@ Public Class frm_Contabil_Modelo_Rateio
                 If IsDBNull(.Fields("DS_LOGINAT").Value) = False Then lbl_UsuarioAt.Text = .Fields("DS_LOGINAT").Value
 
             End With
+            Call Loading_Fim(False)
 
             ' The Validating handlers skip when the field text equals txt_DescCampo. Storing the
             ' loaded text here stops them from re-validating a field that was not changed.
