@@ -137,6 +137,8 @@ Partial Public Class frm_Contratos_Gestao
 
             End With
 
+            Loading_Fim(False)
+
             ' Keeps the converted value exactly as it was loaded; a NULL value is kept as zero.
             If IsNumeric(TbContratos_Gestao.Fields!VL_CONVERTIDO.Value) Then
                 valorSalvo = CDec(TbContratos_Gestao.Fields!VL_CONVERTIDO.Value)
