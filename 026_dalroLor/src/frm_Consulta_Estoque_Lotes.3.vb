@@ -77,7 +77,7 @@ Partial Public Class frm_Consulta_Estoque_Lotes
                 Case "frm_Outras_Notas_Itens"
 
                     frm_Outras_Notas_Itens.txt_Lote.Text = dgv_Estoque.CurrentRow.Cells("CD_LOTE").Value
-                    frm_Outras_Notas_Itens.lbl_Lote.Text = dgv_Estoque.CurrentRow.Cells("DS_LOTE").Value
+                    frm_Outras_Notas_Itens.lbl_Lote.Text = $"{dgv_Estoque.CurrentRow.Cells("DS_LOTE").Value}"
                     ' The notes are appended to txt_OBS, so repeated selections accumulate. Only
                     ' DBNull cells are skipped.
                     frm_Outras_Notas_Itens.txt_OBS.Text = frm_Outras_Notas_Itens.txt_OBS.Text & "Lote: " & dgv_Estoque.CurrentRow.Cells("DS_LOTE").Value
@@ -114,7 +114,7 @@ Partial Public Class frm_Consulta_Estoque_Lotes
                 Case "frm_Pedidos_Rapido"
 
                     frm_Pedidos_Rapido.txt_Lote.Text = dgv_Estoque.CurrentRow.Cells("CD_LOTE").Value
-                    frm_Pedidos_Rapido.lbl_Lote.Text = dgv_Estoque.CurrentRow.Cells("DS_LOTE").Value
+                    frm_Pedidos_Rapido.lbl_Lote.Text = $"{dgv_Estoque.CurrentRow.Cells("DS_LOTE").Value}"
                     ' This caller appends to txt_OBS_Produto and writes no certificate.
                     frm_Pedidos_Rapido.txt_OBS_Produto.Text = frm_Pedidos_Rapido.txt_OBS_Produto.Text & "Lote: " & dgv_Estoque.CurrentRow.Cells("DS_LOTE").Value
                     frm_Pedidos_Rapido.txt_OBS_Produto.Text &= IIf(IsDBNull(dgv_Estoque.CurrentRow.Cells("CD_SAFRA").Value), "", " Safra: " & dgv_Estoque.CurrentRow.Cells("CD_SAFRA").Value)
@@ -129,7 +129,7 @@ Partial Public Class frm_Consulta_Estoque_Lotes
                 Case "frm_Pedidos_Balcao"
 
                     frm_Pedidos_Balcao.txt_Lote.Text = dgv_Estoque.CurrentRow.Cells("CD_LOTE").Value
-                    frm_Pedidos_Balcao.lbl_Lote.Text = dgv_Estoque.CurrentRow.Cells("DS_LOTE").Value
+                    frm_Pedidos_Balcao.lbl_Lote.Text = $"{dgv_Estoque.CurrentRow.Cells("DS_LOTE").Value}"
 
                     Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, frm_Pedidos_Balcao.txt_Lote, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
                     SendKeys.Send("{TAB}")
@@ -137,7 +137,7 @@ Partial Public Class frm_Consulta_Estoque_Lotes
                 Case "frm_Importar_NFe"
 
                     frm_Importar_NFe.txt_Lote.Text = dgv_Estoque.CurrentRow.Cells("CD_LOTE").Value
-                    frm_Importar_NFe.lbl_Lote.Text = dgv_Estoque.CurrentRow.Cells("DS_LOTE").Value
+                    frm_Importar_NFe.lbl_Lote.Text = $"{dgv_Estoque.CurrentRow.Cells("DS_LOTE").Value}"
 
                     Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, frm_Importar_NFe.txt_Lote, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
                     SendKeys.Send("{TAB}")
@@ -145,7 +145,7 @@ Partial Public Class frm_Consulta_Estoque_Lotes
                 Case "frm_Orcamentos_Itens"
 
                     frm_Orcamentos_Itens.txt_Lote.Text = dgv_Estoque.CurrentRow.Cells("CD_LOTE").Value
-                    frm_Orcamentos_Itens.lbl_Lote.Text = dgv_Estoque.CurrentRow.Cells("DS_LOTE").Value
+                    frm_Orcamentos_Itens.lbl_Lote.Text = $"{dgv_Estoque.CurrentRow.Cells("DS_LOTE").Value}"
 
                     Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, frm_Orcamentos_Itens.txt_Lote, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
                     SendKeys.Send("{TAB}")
@@ -153,7 +153,7 @@ Partial Public Class frm_Consulta_Estoque_Lotes
                 Case "frm_Ordem_Producao_Consumo"
 
                     frm_Ordem_Producao_Consumo.txt_Lote.Text = dgv_Estoque.CurrentRow.Cells("CD_LOTE").Value
-                    frm_Ordem_Producao_Consumo.lbl_Lote.Text = dgv_Estoque.CurrentRow.Cells("DS_LOTE").Value
+                    frm_Ordem_Producao_Consumo.lbl_Lote.Text = $"{dgv_Estoque.CurrentRow.Cells("DS_LOTE").Value}"
 
                     Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, frm_Ordem_Producao_Consumo.txt_Lote, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
                     SendKeys.Send("{TAB}")
@@ -161,7 +161,7 @@ Partial Public Class frm_Consulta_Estoque_Lotes
                 Case "frm_Ordem_Producao_Produto_Produzido"
 
                     frm_Ordem_Producao_Produto_Produzido.txt_Lote.Text = dgv_Estoque.CurrentRow.Cells("CD_LOTE").Value
-                    frm_Ordem_Producao_Produto_Produzido.lbl_Lote.Text = dgv_Estoque.CurrentRow.Cells("DS_LOTE").Value
+                    frm_Ordem_Producao_Produto_Produzido.lbl_Lote.Text = $"{dgv_Estoque.CurrentRow.Cells("DS_LOTE").Value}"
 
                     Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, frm_Ordem_Producao_Produto_Produzido.txt_Lote, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
                     SendKeys.Send("{TAB}")
@@ -169,7 +169,7 @@ Partial Public Class frm_Consulta_Estoque_Lotes
                 Case "frm_Requisicao_Itens"
 
                     frm_Requisicao_Itens.txt_Lote.Text = dgv_Estoque.CurrentRow.Cells("CD_LOTE").Value
-                    frm_Requisicao_Itens.lbl_Lote.Text = dgv_Estoque.CurrentRow.Cells("DS_LOTE").Value
+                    frm_Requisicao_Itens.lbl_Lote.Text = $"{dgv_Estoque.CurrentRow.Cells("DS_LOTE").Value}"
 
                     Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, frm_Requisicao_Itens.txt_Lote, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
                     SendKeys.Send("{TAB}")
@@ -177,7 +177,7 @@ Partial Public Class frm_Consulta_Estoque_Lotes
                 Case "frm_Importar_CTe"
 
                     frm_Importar_CTe.txt_Lote.Text = dgv_Estoque.CurrentRow.Cells("CD_LOTE").Value
-                    frm_Importar_CTe.lbl_Lote.Text = dgv_Estoque.CurrentRow.Cells("DS_LOTE").Value
+                    frm_Importar_CTe.lbl_Lote.Text = $"{dgv_Estoque.CurrentRow.Cells("DS_LOTE").Value}"
 
                     Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, frm_Importar_CTe.txt_Lote, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
                     SendKeys.Send("{TAB}")
@@ -185,7 +185,7 @@ Partial Public Class frm_Consulta_Estoque_Lotes
                 Case "frm_Importar_NFe_Outras_Notas"
 
                     frm_Importar_NFe_Outras_Notas.txt_Lote.Text = dgv_Estoque.CurrentRow.Cells("CD_LOTE").Value
-                    frm_Importar_NFe_Outras_Notas.lbl_Lote.Text = dgv_Estoque.CurrentRow.Cells("DS_LOTE").Value
+                    frm_Importar_NFe_Outras_Notas.lbl_Lote.Text = $"{dgv_Estoque.CurrentRow.Cells("DS_LOTE").Value}"
 
                     Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, frm_Importar_NFe_Outras_Notas.txt_Lote, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
                     SendKeys.Send("{TAB}")
@@ -193,7 +193,7 @@ Partial Public Class frm_Consulta_Estoque_Lotes
                 Case "frm_Importar_NFe_NotaFiscal_Entrada"
 
                     frm_Importar_NFe_NotaFiscal_Entrada.txt_Lote.Text = dgv_Estoque.CurrentRow.Cells("CD_LOTE").Value
-                    frm_Importar_NFe_NotaFiscal_Entrada.lbl_Lote.Text = dgv_Estoque.CurrentRow.Cells("DS_LOTE").Value
+                    frm_Importar_NFe_NotaFiscal_Entrada.lbl_Lote.Text = $"{dgv_Estoque.CurrentRow.Cells("DS_LOTE").Value}"
 
                     Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, frm_Importar_NFe_NotaFiscal_Entrada.txt_Lote, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
                     SendKeys.Send("{TAB}")
@@ -201,7 +201,7 @@ Partial Public Class frm_Consulta_Estoque_Lotes
                 Case "frm_Materiais_Contagem_Estoque_Itens"
 
                     frm_Materiais_Contagem_Estoque_Itens.txt_Lote.Text = dgv_Estoque.CurrentRow.Cells("CD_LOTE").Value
-                    frm_Materiais_Contagem_Estoque_Itens.lbl_Lote.Text = dgv_Estoque.CurrentRow.Cells("DS_LOTE").Value
+                    frm_Materiais_Contagem_Estoque_Itens.lbl_Lote.Text = $"{dgv_Estoque.CurrentRow.Cells("DS_LOTE").Value}"
                     ' Only the stock count screen also receives the lot's current stock quantity.
                     frm_Materiais_Contagem_Estoque_Itens.ed_NrEstoque_Atual.Text = dgv_Estoque.CurrentRow.Cells("NR_ESTOQUE").Value
 
@@ -211,7 +211,7 @@ Partial Public Class frm_Consulta_Estoque_Lotes
                 Case "frm_Compras_Solicitacao_Transferencias"
 
                     frm_Compras_Solicitacao_Transferencias.txt_Lote.Text = dgv_Estoque.CurrentRow.Cells("CD_LOTE").Value
-                    frm_Compras_Solicitacao_Transferencias.lbl_Lote.Text = dgv_Estoque.CurrentRow.Cells("DS_LOTE").Value
+                    frm_Compras_Solicitacao_Transferencias.lbl_Lote.Text = $"{dgv_Estoque.CurrentRow.Cells("DS_LOTE").Value}"
 
                     Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, frm_Compras_Solicitacao_Transferencias.txt_Lote, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
                     SendKeys.Send("{TAB}")
@@ -219,7 +219,7 @@ Partial Public Class frm_Consulta_Estoque_Lotes
                 Case "frm_Materiais_Etiquetas"
 
                     frm_Materiais_Etiquetas.txt_Lote.Text = dgv_Estoque.CurrentRow.Cells("CD_LOTE").Value
-                    frm_Materiais_Etiquetas.lbl_Lote.Text = dgv_Estoque.CurrentRow.Cells("DS_LOTE").Value
+                    frm_Materiais_Etiquetas.lbl_Lote.Text = $"{dgv_Estoque.CurrentRow.Cells("DS_LOTE").Value}"
 
                     ' This caller gets no Tab, so focus is not moved on.
                     Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, frm_Materiais_Etiquetas.txt_Lote, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
@@ -227,7 +227,7 @@ Partial Public Class frm_Consulta_Estoque_Lotes
                 Case "frm_Materiais_Almoxarifado_Transferencias"
 
                     frm_Materiais_Almoxarifado_Transferencias.txt_Lote.Text = dgv_Estoque.CurrentRow.Cells("CD_LOTE").Value
-                    frm_Materiais_Almoxarifado_Transferencias.lbl_Lote.Text = dgv_Estoque.CurrentRow.Cells("DS_LOTE").Value
+                    frm_Materiais_Almoxarifado_Transferencias.lbl_Lote.Text = $"{dgv_Estoque.CurrentRow.Cells("DS_LOTE").Value}"
 
                     ' This caller gets no Tab either.
                     Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, frm_Materiais_Almoxarifado_Transferencias.txt_Lote, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
