@@ -290,6 +290,7 @@ Partial Public Class frm_Consulta_Estoque_Lotes
 
                     ' Exit items get the same per-item stock call, with 47 in place of 5, and no
                     ' lot recalculation.
+                    Try
                     If .RecordCount > 0 Then
 
                         Do While Not .EOF
@@ -302,7 +303,9 @@ Partial Public Class frm_Consulta_Estoque_Lotes
 
                     End If
 
-                    .Close()
+                    Finally
+                        Call Fechar_Recordset(Rst_RegistroSaida)
+                    End Try
                     Rst_RegistroSaida = Nothing
                 End With
 
