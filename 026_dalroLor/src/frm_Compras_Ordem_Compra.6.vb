@@ -151,9 +151,9 @@ Partial Public Class frm_Compras_Ordem_Compra
                 Else
                     Dim departamentoValido As Boolean = False
                     For x As Integer = 0 To listaDepartamentoUsuario.Count - 1
-                        ' CDbl throws on non-numeric department text, so such input ends in the
-                        ' Catch block, not as a field error.
-                        If listaDepartamentoUsuario(x).CodigoDepartamento = CDbl(txt_Departamento.Text) Then
+                        ' Non-numeric department text matches no department, so such input is
+                        ' reported as a field error.
+                        If IsNumeric(txt_Departamento.Text) AndAlso listaDepartamentoUsuario(x).CodigoDepartamento = CDbl(txt_Departamento.Text) Then
                             departamentoValido = True
                             Exit For
                         End If
@@ -344,7 +344,7 @@ Partial Public Class frm_Compras_Ordem_Compra
                     .Fields("DS_NRO_CONTROLE").Value = DBNull.Value
                 End If
 
-                If Trim(txt_Conta_Contabil.Text) <> "" Then
+                If IsNumeric(txt_Conta_Contabil.Text) Then
                     .Fields("CD_CONTA_CONTABIL").Value = txt_Conta_Contabil.Text
                 Else
                     .Fields("CD_CONTA_CONTABIL").Value = DBNull.Value
