@@ -14,7 +14,10 @@ Partial Public Class frm_Compras_Solicitacao
         Localizar = 4
     End Enum
 
+    Private Gravacao_Concluida As Boolean
+
     Private Sub Gravar(ByVal Comando As Byte)
+        Gravacao_Concluida = True
         Try
             If btn_Salvar.Enabled = False Then Exit Sub
 
@@ -42,6 +45,7 @@ Partial Public Class frm_Compras_Solicitacao
             If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) = True Then
                 MsgBox("Existem Campos que ainda não Foram Válidados. Favor Corrigir!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                 Seta_Foco_Erro(frm_Principal.ErrorProvider, Me)
+                Gravacao_Concluida = False
                 Exit Sub
             End If
 
@@ -131,6 +135,7 @@ Partial Public Class frm_Compras_Solicitacao
             frm_Principal.st_Status.Text = "Pronto."
 
         Catch Exc As Exception
+            Gravacao_Concluida = False
             ' Discards the pending AddNew or edit so the recordset is not left in edit mode.
             If TbSolicitacao.State = 1 AndAlso Not TbSolicitacao.BOF AndAlso Not TbSolicitacao.EOF Then TbSolicitacao.CancelUpdate()
             Trata_Erros(Exc.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
@@ -178,6 +183,7 @@ Partial Public Class frm_Compras_Solicitacao
 
                 ' No matching row leaves the fields untouched and only resets the buttons.
                 If .RecordCount <= 0 Then
+                    Loading_Principal(False)
                     Controla_Botoes(Principal_Botao.Localizar)
                     Exit Sub
                 End If
@@ -293,6 +299,7 @@ Partial Public Class frm_Compras_Solicitacao
                 If btn_Editar.Enabled = False Then
                     If MsgBox("Salvar Registro?", vbYesNo + vbQuestion, My.Application.Info.Title) = vbYes Then
                         Gravar(Principal_Botao.Novo)
+                        If Not Gravacao_Concluida Then Exit Sub
                     End If
                 End If
             End If
