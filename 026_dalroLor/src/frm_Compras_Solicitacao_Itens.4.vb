@@ -152,9 +152,10 @@ Partial Public Class frm_Compras_Solicitacao_Itens
 
   Private Sub Atualiza_Item()
 
+    Dim TbItem As New ADODB.Recordset
+
     Try
 
-      Dim TbItem As New ADODB.Recordset
       Dim vSql As String
 
       With TbItem
@@ -195,6 +196,7 @@ Partial Public Class frm_Compras_Solicitacao_Itens
 
     Catch ex As Exception
 
+      Call Fechar_Recordset(TbItem)
       Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 
     End Try
