@@ -290,6 +290,7 @@ Partial Public Class frm_Compras_Solicitacao_Itens
 
                 ' Nothing found leaves the fields as Type_Cast cleared them.
                 If .RecordCount <= 0 Then
+                    Loading_Fim(False)
                     Controla_Botoes(4)
                     Exit Sub
                 End If
