@@ -229,6 +229,7 @@ Partial Public Class frm_Compras_Ordem_Compra
                                 "WHERE CD_ENTIDADE = " & txt_Transportador.Text & " AND X_TRANSPORTADOR = 1 " & Get_Filtro_Entidade_Filial(Me)
                 Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Transportador, C)
                 C = String.Empty
+                Try
                 If Transportador.RecordCount = 0 Then
                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_Transportador, "Nenhum Transportador com este Código", ErrorIconAlignment.MiddleLeft)
                     txt_Transportador.Focus()
@@ -247,7 +248,9 @@ Partial Public Class frm_Compras_Ordem_Compra
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_Transportador, "", ErrorIconAlignment.MiddleLeft)
                     End If
                 End If
-                Transportador.Close()
+                Finally
+                Fechar_Recordset(Transportador)
+                End Try
                 Transportador = Nothing
             Else
                 txt_Transportador_Digitado.Text = ""
@@ -313,6 +316,7 @@ Partial Public Class frm_Compras_Ordem_Compra
                 Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Carteira, C)
                 C = String.Empty
 
+                Try
                 If Carteira.RecordCount = 0 Then
                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_Carteira, "Nenhuma Carteira com este Código.", ErrorIconAlignment.MiddleLeft)
                     e.Cancel = True
@@ -320,7 +324,9 @@ Partial Public Class frm_Compras_Ordem_Compra
                     lbl_Carteira.Text = Carteira.Fields("DS_CARTEIRA").Value
                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_Carteira, "", ErrorIconAlignment.MiddleLeft)
                 End If
-                Carteira.Close()
+                Finally
+                Fechar_Recordset(Carteira)
+                End Try
                 Carteira = Nothing
             Else
                 lbl_Carteira.Text = ""
@@ -377,6 +383,7 @@ Partial Public Class frm_Compras_Ordem_Compra
 
                 Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, FrPagto, C)
                 C = String.Empty
+                Try
                 If FrPagto.RecordCount = 0 Then
                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_FrPagto, "Nenhuma Forma de Pagamento com este Código", ErrorIconAlignment.MiddleLeft)
                     e.Cancel = True
@@ -384,7 +391,9 @@ Partial Public Class frm_Compras_Ordem_Compra
                     lbl_FrPagto.Text = FrPagto.Fields("DS_FORMA_PAGAMENTO").Value
                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_FrPagto, "", ErrorIconAlignment.MiddleLeft)
                 End If
-                FrPagto.Close()
+                Finally
+                Fechar_Recordset(FrPagto)
+                End Try
                 FrPagto = Nothing
             Else
                 lbl_FrPagto.Text = ""

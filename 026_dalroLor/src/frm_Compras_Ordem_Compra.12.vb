@@ -221,6 +221,7 @@ Partial Public Class frm_Compras_Ordem_Compra
                     Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst_Descricao, sSQL)
                     sSQL = ""
 
+                    Try
                     If .RecordCount = 0 Then
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Cotacao, "Nenhum Registro com este Código", ErrorIconAlignment.MiddleLeft)
                         ' Only a numeric code with no matching quotation holds focus.
@@ -229,8 +230,9 @@ Partial Public Class frm_Compras_Ordem_Compra
                         lbl_Fornecedor_Cotacao.Text = .Fields("DS_FORNECEDOR").Value
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Cotacao, "", ErrorIconAlignment.MiddleLeft)
                     End If
-
-                    .Close()
+                    Finally
+                    Fechar_Recordset(Rst_Descricao)
+                    End Try
 
                 End With
 

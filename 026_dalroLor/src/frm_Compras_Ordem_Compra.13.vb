@@ -162,6 +162,7 @@ Partial Public Class frm_Compras_Ordem_Compra
                     Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, TbMoeda, X_Select)
                     X_Select = String.Empty
 
+                    Try
                     If .RecordCount = 0 Then
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_Moeda, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
@@ -171,8 +172,9 @@ Partial Public Class frm_Compras_Ordem_Compra
 
                         Get_Cotacao_Moeda()
                     End If
-
-                    .Close()
+                    Finally
+                    Fechar_Recordset(TbMoeda)
+                    End Try
                     TbMoeda = Nothing
                 End With
             Else
