@@ -186,9 +186,9 @@ Partial Public Class frm_Configuracao_Padrao_Sistema
             ElseIf Not String.IsNullOrEmpty(txt_CaminhoFisicoServidorBackup.Text) Then
 
                 MsgBox("O Diretório informado não pode ser utilizado." & vbNewLine & "Verifique a informação inserida.", MsgBoxStyle.Information, My.Application.Info.Title)
-                ' Focus is requested but e.Cancel stays False, and the rejected text is left in
-                ' place.
+                ' The event is cancelled so focus stays in the box.
                 txt_CaminhoFisicoServidorBackup.Focus()
+                e.Cancel = True
 
             End If
 
