@@ -312,6 +312,8 @@ Public Class frm_Configuracoes_Mivorio_EDoc
 
             Call Controla_Botoes(4)
 
+            Call Loading_Fim(False)
+
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name)
