@@ -20,7 +20,7 @@ Partial Public Class frm_Configuracao_Padrao_Sistema
 
             ' Moves focus off the current control so its validation can run and set the
             ' ErrorProvider before the error check below.
-            SendKeys.Send("{TAB}")
+            SendKeys.SendWait("{TAB}")
             If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) = True Then
                 MsgBox("Existem Campos que ainda não Foram Válidados. Favor Corrigir!", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, My.Application.Info.Title)
                 Seta_Foco_Erro(frm_Principal.ErrorProvider, Me)
