@@ -127,7 +127,7 @@ Partial Public Class frm_Compras_Solicitacao_Transferencias
                 Dim Rst As New Recordset
                 With Rst
                     .ActiveConnection = CnBanco
-                    .CursorLocation = CursorLocationEnum.adUseServer
+                    .CursorLocation = CursorLocationEnum.adUseClient
                 End With
                 Dim Txt_SQL As String = "SELECT CD_STATUS, DS_STATUS FROM DBO.TBL_STATUS WHERE CD_STATUS = " & ed_Status.Text
 
