@@ -516,6 +516,7 @@ Public Class frm_Contratos_Gestao_Termos_Aditivos
 
 
             Call Controla_Botoes(4)
+            Call Loading_Fim(False)
 
             frm_Principal.st_Status.Text = "Pronto."
 
