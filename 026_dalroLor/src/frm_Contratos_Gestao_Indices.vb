@@ -245,6 +245,7 @@ Sair:
             End If
             ' Novo(2) also closes the recordset, so the deleted row is not kept for the next save.
             Call Novo(2)
+            Call Loading_Fim(False)
             If txt_Moeda.Enabled = True Then txt_Moeda.Focus()
             frm_Principal.st_Status.Text = "Pronto."
         Catch Ex As Exception
@@ -390,6 +391,7 @@ Sair:
             End With
             ' Besides the buttons, this takes the history snapshot for the record just loaded.
             Call Controla_Botoes(4) 'Pesquisar e Outros atualiza a Barra de Dados do Menu
+            Call Loading_Fim(False)
             frm_Principal.st_Status.Text = "Pronto."
         Catch Ex As Exception
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
