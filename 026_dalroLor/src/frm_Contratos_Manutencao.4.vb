@@ -62,9 +62,9 @@ Partial Public Class frm_Contratos_Manutencao
             ' Filtro Filial
             If Trim(Me.txt_Filial.Text) <> "" AndAlso Me.txt_Filial.Text.Split(";"c).All(Function(p) IsNumeric(p)) Then
                 ' Several branches are typed as a semicolon list. For example, "1;3" becomes
-                ' "(HORAS.CD_FILIAL = 1 OR CD_FILIAL = 3)". The filter is skipped if any part is
-                ' not numeric, including an empty part from a trailing ";".
-                FiltroGrid.Append(String.Format(" AND (HORAS.CD_FILIAL = {0})", Replace(Me.txt_Filial.Text, ";", " OR CD_FILIAL = ")))
+                ' "(HORAS.CD_FILIAL = 1 OR HORAS.CD_FILIAL = 3)". The filter is skipped if any part
+                ' is not numeric, including an empty part from a trailing ";".
+                FiltroGrid.Append(String.Format(" AND (HORAS.CD_FILIAL = {0})", Replace(Me.txt_Filial.Text, ";", " OR HORAS.CD_FILIAL = ")))
             End If
 
             ' Filtro Entidade
