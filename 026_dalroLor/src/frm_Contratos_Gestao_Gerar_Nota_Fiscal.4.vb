@@ -315,9 +315,9 @@ Partial Public Class frm_Contratos_Gestao_Gerar_Nota_Fiscal
 
                 End If
 
-                ' Both emission date fields are converted here, so the initial date must also hold
-                ' a date. A failed conversion ends in the Catch at 533.
-                If IsDate(txt_DtFinal_Emissao.Text) Then
+                ' Both emission date fields are converted here, so the range applies only when
+                ' both hold a date.
+                If IsDate(txt_DtInicial_Emissao.Text) AndAlso IsDate(txt_DtFinal_Emissao.Text) Then
 
                     If Valida_Periodo Then
 
