@@ -207,7 +207,7 @@ Partial Public Class frm_Contratos_Gestao_Gerar_Nota_Fiscal
                 End If
                 ' The comparison is strict, so an end date equal to the start is accepted. An
                 ' earlier end date is only flagged: e.Cancel is not set and focus may leave.
-                If CDate(Me.txt_DtFinal_Emissao.Text) < CDate(Me.txt_DtInicial_Emissao.Text) Then
+                If IsDate(Me.txt_DtInicial_Emissao.Text) AndAlso CDate(Me.txt_DtFinal_Emissao.Text) < CDate(Me.txt_DtInicial_Emissao.Text) Then
                     Call Provider_Erro(frm_Principal.ErrorProvider, Me.txt_DtFinal_Emissao, "A Data Final deve ser Maior que a Data Inicial.", ErrorIconAlignment.MiddleLeft)
                 Else
                     Call Provider_Erro(frm_Principal.ErrorProvider, Me.txt_DtInicial_Emissao, "", ErrorIconAlignment.MiddleLeft)
