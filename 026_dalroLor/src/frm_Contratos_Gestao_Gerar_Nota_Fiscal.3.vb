@@ -210,9 +210,11 @@ Partial Public Class frm_Contratos_Gestao_Gerar_Nota_Fiscal
       Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, ObjDados, strSQL)
       strSQL = String.Empty
 
-      ' A missing user row or a null flag throws. The handler catches it, and X_Altera_CME keeps
-      ' its previous value (False at start).
-      Me.X_Altera_CME = CBool(AdoDados.Fields("X_ALTERAR_CME").Value)
+      ' A missing user row or a null flag leaves X_Altera_CME at its previous value (False at
+      ' start).
+      If AdoDados.RecordCount > 0 AndAlso Not IsDBNull(AdoDados.Fields("X_ALTERAR_CME").Value) Then
+        Me.X_Altera_CME = CBool(AdoDados.Fields("X_ALTERAR_CME").Value)
+      End If
 
       AdoDados.Close()
       ObjDados = Nothing
