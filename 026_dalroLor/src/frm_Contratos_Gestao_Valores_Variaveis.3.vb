@@ -26,8 +26,8 @@ Partial Public Class frm_Contratos_Gestao_Valores_Variaveis
             ' The copy takes every listed column from the source row but records the current user
             ' as creator and updater and stamps both dates with the server's GETDATE().
             CnBanco.Execute("INSERT INTO TBL_CONTRATOS_GESTAO_VALORES_VARIAVEIS " &
-                                           "(CD_ENTIDADE, CD_SERVICO,      CD_USUARIO,        CD_USUARIOAT,            DS_OBS, DT_LANCAMENTO, DT_CADASTRO, DT_ATUALIZACAO, NR_QUANTIDADE, VL_UNITARIO, DT_INICIO, DT_FIM, CD_EMPRESA, CD_FILIAL, X_ATIVO, DS_REFERENTE, CD_OBRA, VL_MATERIAIS, CD_CONTRATO_VINCULADO, NR_CONTRATO, CD_VENDEDOR, DS_CODIGO_AUXILIAR)" &
-                                    "SELECT                                              CD_ENTIDADE, CD_SERVICO," & Codigo_Usuario & " , " & Codigo_Usuario & " ,  DS_OBS, DT_LANCAMENTO,   GETDATE(), GETDATE(),      NR_QUANTIDADE, VL_UNITARIO, DT_INICIO, DT_FIM, CD_EMPRESA, CD_FILIAL, X_ATIVO, DS_REFERENTE, CD_OBRA, VL_MATERIAIS, CD_CONTRATO_VINCULADO, NR_CONTRATO, CD_VENDEDOR, DS_CODIGO_AUXILIAR " &
+                                           "(CD_ENTIDADE, CD_SERVICO,      CD_USUARIO,        CD_USUARIOAT,            DS_OBS, DT_LANCAMENTO, DT_CADASTRO, DT_ATUALIZACAO, NR_QUANTIDADE, VL_UNITARIO, VL_CONVERTIDO, VL_TOTAL_SERVICO, DT_INICIO, DT_FIM, CD_EMPRESA, CD_FILIAL, X_ATIVO, DS_REFERENTE, CD_OBRA, VL_MATERIAIS, CD_CONTRATO_VINCULADO, NR_CONTRATO, CD_VENDEDOR, DS_CODIGO_AUXILIAR)" &
+                                    "SELECT                                              CD_ENTIDADE, CD_SERVICO," & Codigo_Usuario & " , " & Codigo_Usuario & " ,  DS_OBS, DT_LANCAMENTO,   GETDATE(), GETDATE(),      NR_QUANTIDADE, VL_UNITARIO, VL_CONVERTIDO, VL_TOTAL_SERVICO, DT_INICIO, DT_FIM, CD_EMPRESA, CD_FILIAL, X_ATIVO, DS_REFERENTE, CD_OBRA, VL_MATERIAIS, CD_CONTRATO_VINCULADO, NR_CONTRATO, CD_VENDEDOR, DS_CODIGO_AUXILIAR " &
                                     "FROM TBL_CONTRATOS_GESTAO_VALORES_VARIAVEIS " &
                                     "WHERE CD_VALOR_VARIAVEL = " & lbl_Cod.Text)
 
@@ -324,11 +324,11 @@ Partial Public Class frm_Contratos_Gestao_Valores_Variaveis
     End Sub
 
     Private Function CalcularValorAtual() As Decimal
-        ' Counts months from the month numbers only, inclusive of both ends: 15/03 to 10/05 gives
+        ' Counts calendar months, inclusive of both ends: 15/03 to 10/05 gives
         ' 5 - 3 + 1 = 3 months, so a unit value of 100 and quantity 2 give 3 * 100 * 2 = 600. Both
         ' date boxes must hold valid dates, or Convert.ToDateTime throws and Gravar's handler
         ' reports the error.
-        Dim meses As Integer = Convert.ToDateTime(Me.txt_DtFinal.Text).Month - Convert.ToDateTime(Me.txt_DtInicial.Text).Month + 1
+        Dim meses As Integer = CInt(DateDiff(DateInterval.Month, Convert.ToDateTime(Me.txt_DtInicial.Text), Convert.ToDateTime(Me.txt_DtFinal.Text))) + 1
         Return meses * Me.txt_VlUnitario.Text * Me.txt_NrQuantidade.Text
     End Function
 
