@@ -252,7 +252,7 @@ Public Class frm_ControleEntregaFechamentoCarga
                             e.Cancel = True
                         ElseIf Cds_Veiculo.Count > 1 Then
                             Me.lbl_Veiculo.Text = "SELEÇÃO MULTIPLA"
-                            Call Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Veiculo, "", ErrorIconAlignment.MiddleLeft)
+                            If Not e.Cancel Then Call Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Veiculo, "", ErrorIconAlignment.MiddleLeft)
                         Else
                             Me.lbl_Veiculo.Text = .Fields("DS_VEICULO").Value
                             Call Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Veiculo, "", ErrorIconAlignment.MiddleLeft)
@@ -509,7 +509,7 @@ Public Class frm_ControleEntregaFechamentoCarga
             ' Only pending AddNew or edits are discarded. Rows already updated and UPDATE
             ' statements already executed in earlier iterations stay in the database.
             If TbCarga.State = 1 AndAlso Not TbCarga.BOF AndAlso Not TbCarga.EOF Then TbCarga.CancelUpdate()
-            TbCargaItens.CancelUpdate()
+            If TbCargaItens.State = 1 AndAlso Not TbCargaItens.BOF AndAlso Not TbCargaItens.EOF Then TbCargaItens.CancelUpdate()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
