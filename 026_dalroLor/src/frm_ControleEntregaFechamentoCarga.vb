@@ -195,7 +195,7 @@ Public Class frm_ControleEntregaFechamentoCarga
                             e.Cancel = True
                         ElseIf Cds_Motorista.Count > 1 Then
                             Me.lbl_Motorista.Text = "SELEÇÃO MULTIPLA"
-                            Call Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Motorista, "", ErrorIconAlignment.MiddleLeft)
+                            If Not e.Cancel Then Call Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Motorista, "", ErrorIconAlignment.MiddleLeft)
                         Else
                             Me.lbl_Motorista.Text = .Fields("DS_ENTIDADE").Value
                             Call Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Motorista, "", ErrorIconAlignment.MiddleLeft)
