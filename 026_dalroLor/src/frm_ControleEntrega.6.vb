@@ -274,7 +274,7 @@ Partial Public Class frm_ControleEntrega
 
                         ElseIf arAux.Count() > 1 Then
                             lbl_Filial.Text = "SELEÇÃO MULTIPLA"
-                            Call Provider_Erro(frm_Principal.ErrorProvider, ed_Filial, "", ErrorIconAlignment.MiddleLeft)
+                            If Not e.Cancel Then Call Provider_Erro(frm_Principal.ErrorProvider, ed_Filial, "", ErrorIconAlignment.MiddleLeft)
 
                         Else
                             lbl_Filial.Text = TbAux.Fields("DS_FILIAL").Value()
