@@ -189,7 +189,7 @@ Public Class frm_ControleEntregaMontagemCarga
                         e.Cancel = True
                     ElseIf Filial.Count > 1 Then
                         lbl_Filial.Text = "SELEÇÃO MULTIPLA"
-                        Provider_Erro(frm_Principal.ErrorProvider, txt_Filial, "", ErrorIconAlignment.MiddleLeft)
+                        If Not e.Cancel Then Provider_Erro(frm_Principal.ErrorProvider, txt_Filial, "", ErrorIconAlignment.MiddleLeft)
                     Else
                         lbl_Filial.Text = TbFilial.Fields("DS_FILIAL").Value
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Filial, "", ErrorIconAlignment.MiddleLeft)
@@ -272,7 +272,7 @@ Public Class frm_ControleEntregaMontagemCarga
                         e.Cancel = True
                     ElseIf Filial.Count > 1 Then
                         lbl_Serie.Text = "SELEÇÃO MULTIPLA"
-                        Provider_Erro(frm_Principal.ErrorProvider, txt_Serie, "", ErrorIconAlignment.MiddleLeft)
+                        If Not e.Cancel Then Provider_Erro(frm_Principal.ErrorProvider, txt_Serie, "", ErrorIconAlignment.MiddleLeft)
                     Else
                         lbl_Serie.Text = TbFiliaSerie.Fields("DS_SERIE").Value
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Serie, "", ErrorIconAlignment.MiddleLeft)
@@ -339,7 +339,7 @@ Public Class frm_ControleEntregaMontagemCarga
                         e.Cancel = True
                     ElseIf Cliente.Count > 1 Then
                         lbl_Cliente.Text = "SELEÇÃO MULTIPLA"
-                        Provider_Erro(frm_Principal.ErrorProvider, txt_Cliente, "", ErrorIconAlignment.MiddleLeft)
+                        If Not e.Cancel Then Provider_Erro(frm_Principal.ErrorProvider, txt_Cliente, "", ErrorIconAlignment.MiddleLeft)
                     Else
                         lbl_Cliente.Text = TbClientes.Fields("DS_ENTIDADE").Value
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Cliente, "", ErrorIconAlignment.MiddleLeft)
