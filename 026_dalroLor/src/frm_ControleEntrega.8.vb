@@ -207,8 +207,8 @@ Partial Public Class frm_ControleEntrega
         Catch ex As Exception
             Call Loading_Fim(False)
             Trata_Erros(ex.Message & vbNewLine & "Natureza Do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
-            Me.TbEntrega.CancelUpdate()
-            Me.TbEntregaItens.CancelUpdate()
+            If Me.TbEntrega.State = ADODB.ObjectStateEnum.adStateOpen Then Me.TbEntrega.CancelUpdate()
+            If Me.TbEntregaItens.State = ADODB.ObjectStateEnum.adStateOpen Then Me.TbEntregaItens.CancelUpdate()
         End Try
 
     End Sub
@@ -307,8 +307,8 @@ Partial Public Class frm_ControleEntrega
         Catch ex As Exception
             Call Loading_Fim(False)
             Trata_Erros(ex.Message & vbNewLine & "Natureza Do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
-            Me.TbEntrega.CancelUpdate()
-            Me.TbEntregaItens.CancelUpdate()
+            If Me.TbEntrega.State = ADODB.ObjectStateEnum.adStateOpen Then Me.TbEntrega.CancelUpdate()
+            If Me.TbEntregaItens.State = ADODB.ObjectStateEnum.adStateOpen Then Me.TbEntregaItens.CancelUpdate()
         Finally
             Call Fechar_Recordset(TbPdv)
         End Try

@@ -97,8 +97,8 @@ Partial Public Class frm_ControleEntrega
             Trata_Erros(ex.Message + vbCrLf + "Natureza Do Evento: " + MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 
             ' Only a pending AddNew is cancelled. Rows that already passed Update are not undone.
-            TbEntrega.CancelUpdate()
-            TbEntregaItens.CancelUpdate()
+            If TbEntrega.State = ADODB.ObjectStateEnum.adStateOpen Then TbEntrega.CancelUpdate()
+            If TbEntregaItens.State = ADODB.ObjectStateEnum.adStateOpen Then TbEntregaItens.CancelUpdate()
 
         End Try
 
@@ -190,8 +190,8 @@ Partial Public Class frm_ControleEntrega
             Trata_Erros(ex.Message + vbCrLf + "Natureza Do Evento: " + MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 
             ' Rows already saved stay in the table, and only the row being added is dropped.
-            TbEntrega.CancelUpdate()
-            TbEntregaItens.CancelUpdate()
+            If TbEntrega.State = ADODB.ObjectStateEnum.adStateOpen Then TbEntrega.CancelUpdate()
+            If TbEntregaItens.State = ADODB.ObjectStateEnum.adStateOpen Then TbEntregaItens.CancelUpdate()
 
         End Try
 
@@ -278,8 +278,8 @@ Partial Public Class frm_ControleEntrega
             Procedures.Loading_Fim(False)
             Trata_Erros(ex.Message + vbCrLf + "Natureza Do Evento: " + MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 
-            TbEntrega.CancelUpdate()
-            TbEntregaItens.CancelUpdate()
+            If TbEntrega.State = ADODB.ObjectStateEnum.adStateOpen Then TbEntrega.CancelUpdate()
+            If TbEntregaItens.State = ADODB.ObjectStateEnum.adStateOpen Then TbEntregaItens.CancelUpdate()
 
         End Try
 
