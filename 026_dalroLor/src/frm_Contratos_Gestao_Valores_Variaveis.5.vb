@@ -364,7 +364,7 @@ Partial Public Class frm_Contratos_Gestao_Valores_Variaveis
             If txt_VlUnitario.Text = txt_DescCampo Then Exit Sub
             ' The error mark is cleared only for a positive price, and zero leaves any error
             ' shown.
-            If CDbl(txt_VlUnitario.Text) > 0 Then
+            If IsNumeric(txt_VlUnitario.Text) AndAlso CDbl(txt_VlUnitario.Text) > 0 Then
                 Provider_Erro(frm_Principal.ErrorProvider, txt_VlUnitario, "", ErrorIconAlignment.MiddleLeft)
             End If
             Call Formata_Campos()
@@ -411,7 +411,7 @@ Partial Public Class frm_Contratos_Gestao_Valores_Variaveis
     Private Sub txt_NrQuantidade_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_NrQuantidade.Validating
         Try
             If txt_NrQuantidade.Text = txt_DescCampo Then Exit Sub
-            If CDbl(txt_NrQuantidade.Text) > 0 Then
+            If IsNumeric(txt_NrQuantidade.Text) AndAlso CDbl(txt_NrQuantidade.Text) > 0 Then
                 Provider_Erro(frm_Principal.ErrorProvider, txt_NrQuantidade, "", ErrorIconAlignment.MiddleLeft)
             End If
             Call Formata_Campos()
