@@ -275,10 +275,10 @@ Partial Public Class frm_Contratos_Gestao_Valores_Fixos
             Dim NrCasasdecimaisTotalCont = Busca_Campo_Tabela("", "", "NR_PADRAO_VL_TOTAL_CONTRATOS", "TBL_NOTAS_FATURAMENTO_CONFIGURACOES", "CD_EMPRESA = " & Codigo_Empresa & " AND CD_FILIAL = " & Codigo_Filial, "", "")
 
             'recarregando o valor do contrato a partir da MODALIDADE VALOR
-            If frm_Contratos_Gestao.txt_Codigo.Text <> "" Then
+            If IsNumeric(txt_Contrato.Text) Then
                 ' The contract header total is recalculated after every save so it includes this
                 ' entry.
-                _contratosServico.RecalcularValorContratoCabecalho(Convert.ToInt64(frm_Contratos_Gestao.txt_Codigo.Text), CInt(NrCasasdecimaisTotalCont))
+                _contratosServico.RecalcularValorContratoCabecalho(Convert.ToInt64(txt_Contrato.Text), CInt(NrCasasdecimaisTotalCont))
             End If
 
             Localizar()
