@@ -88,7 +88,7 @@ Partial Public Class frm_Contratos_Gestao_Valores_Variaveis
             ' timesheet rows.
             If IsNumeric(lbl_Cod.Text) Then removerServicoTimeSheet(lbl_Cod.Text)
 
-            If frm_Contratos_Gestao.txt_Codigo.Text <> "" Then
+            If Trim(frm_Chamou_Local) = "frm_Contratos_Gestao" AndAlso frm_Contratos_Gestao.txt_Codigo.Text <> "" Then
                 ' The total-calculation setting is read per company and branch and passed to the
                 ' header recalculation.
                 Dim NR_PADRAO_VL_TOTAL_CONTRATOS = Busca_Campo_Tabela("", "", "NR_PADRAO_VL_TOTAL_CONTRATOS", "TBL_NOTAS_FATURAMENTO_CONFIGURACOES", "CD_EMPRESA = " & Codigo_Empresa & " AND CD_FILIAL = " & Codigo_Filial, "", "")
