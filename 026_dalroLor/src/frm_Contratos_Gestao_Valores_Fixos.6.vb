@@ -250,6 +250,7 @@ Partial Public Class frm_Contratos_Gestao_Valores_Fixos
 
                 With Rst
 
+                    Try
                     If .RecordCount = 0 Then
                         Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Contrato, "Nenhum Registro com este Código.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                         ' Cancelling keeps the focus in the box until a contract that exists is
@@ -273,7 +274,9 @@ Partial Public Class frm_Contratos_Gestao_Valores_Fixos
 
                     End If
 
-                    .Close()
+                    Finally
+                    Call Fechar_Recordset(Rst)
+                    End Try
 
                 End With
 
