@@ -45,23 +45,6 @@ Partial Public Class frm_Compras_Ordem_Compra_Itens
             Dim X_Comando As String
             Dim rRET
 
-            ' This runs before the field checks. Once confirmed, the header freight, other and
-            ' discount values are already cleared, even if a later check ends the save.
-            If Verifica_Frete() = True Then
-                ' DefaultButton2 makes No the default answer, so pressing Enter keeps the freight
-                ' values.
-                If MsgBox("Os Valores de Frete Conhecimento, Frete NF, Valor de Outras e Seguro serão Apagados devido o Calculo do Rateio?" & Chr(13) & "Confirma Operação?", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = MsgBoxResult.No Then
-                    Exit Sub
-                End If
-                '-> Se Confirmou e Existir Valor de Frete a Remove da Ordem de Compra
-                CnBanco.Execute("UPDATE DBO.TBL_COMPRAS_ORDEM_COMPRA SET AL_ICMS_FRETEAP = 0, VL_FRETEAP = 0, VL_FRETE = 0, VL_OUTRAS = 0, VL_DESCONTO = 0 WHERE CD_ORDEM_COMPRA = " & CLng(ed_Ordem_Compra.Text), rRET)
-                frm_Compras_Ordem_Compra.txt_VlFrete_Conhecimento.Text = "0,00"
-                frm_Compras_Ordem_Compra.txt_VlFrete_NF.Text = "0,00"
-                frm_Compras_Ordem_Compra.txt_VlOutras.Text = "0,00"
-                frm_Compras_Ordem_Compra.txt_VlDesconto.Text = "0,00"
-                frm_Compras_Ordem_Compra.txt_AliquotaICMS_Conhecimento_Frete.Text = "0,00"
-            End If
-
 
             frm_Principal.st_Status.Text = "Aguarde... Validando Campos Obrigatórios."
             Application.DoEvents()
@@ -132,6 +115,23 @@ Partial Public Class frm_Compras_Ordem_Compra_Itens
                 If Verifica_Permissao_Quantidade_Compra(Me.txt_Produto.Text, Me.txt_NrQuantidade.Text) = False Then
                     Exit Sub
                 End If
+            End If
+
+            ' This runs after the field and permission checks, so the header freight, other and
+            ' discount values are cleared only once those checks have passed.
+            If Verifica_Frete() = True Then
+                ' DefaultButton2 makes No the default answer, so pressing Enter keeps the freight
+                ' values.
+                If MsgBox("Os Valores de Frete Conhecimento, Frete NF, Valor de Outras e Seguro serão Apagados devido o Calculo do Rateio?" & Chr(13) & "Confirma Operação?", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = MsgBoxResult.No Then
+                    Exit Sub
+                End If
+                '-> Se Confirmou e Existir Valor de Frete a Remove da Ordem de Compra
+                CnBanco.Execute("UPDATE DBO.TBL_COMPRAS_ORDEM_COMPRA SET AL_ICMS_FRETEAP = 0, VL_FRETEAP = 0, VL_FRETE = 0, VL_OUTRAS = 0, VL_DESCONTO = 0 WHERE CD_ORDEM_COMPRA = " & CLng(ed_Ordem_Compra.Text), rRET)
+                frm_Compras_Ordem_Compra.txt_VlFrete_Conhecimento.Text = "0,00"
+                frm_Compras_Ordem_Compra.txt_VlFrete_NF.Text = "0,00"
+                frm_Compras_Ordem_Compra.txt_VlOutras.Text = "0,00"
+                frm_Compras_Ordem_Compra.txt_VlDesconto.Text = "0,00"
+                frm_Compras_Ordem_Compra.txt_AliquotaICMS_Conhecimento_Frete.Text = "0,00"
             End If
 
             frm_Principal.st_Status.Text = "Aguarde... Iniciando Gravação."
