@@ -528,7 +528,7 @@ Partial Public Class frm_Compras_Ordem_Compra_Itens
 
             Comando = String.Empty
 
-            st_Status.Text = "Pronto."
+            If dgv_UltimaCompra.RowCount > 0 Then st_Status.Text = "Pronto."
 
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
