@@ -155,6 +155,7 @@ Partial Public Class frm_Compras_Sugestao
 
                         If .RecordCount = 0 Then
                             Call Provider_Erro(frm_Principal.ErrorProvider, ed_Filial, "Nenhuma Filial com este Código", ErrorIconAlignment.MiddleLeft)
+                            lbl_Filial.Text = ""
                             e.Cancel = True
                         Else
                             If vStr.Count > 1 Then
