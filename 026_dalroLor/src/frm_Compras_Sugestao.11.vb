@@ -46,7 +46,7 @@ Partial Public Class frm_Compras_Sugestao
 
     ''' <summary>
     ''' Fills one history tab with the rows of a history view for the product: as GetCompras does,
-    ''' the branch filter applies when ed_Filial holds one code and the date range when the end date
+    ''' the branch filter applies to the codes ed_Filial holds and the date range when the end date
     ''' is a date, compared as yyyy-mm-dd text on the view's date column.
     ''' </summary>
     Private Sub Carregar_Historico_Produto(ByVal Descricao As String, ByVal Visao As String, ByVal Campo_Data As String,
@@ -59,10 +59,7 @@ Partial Public Class frm_Compras_Sugestao
             Dim Condicao As String = "(CD_MATERIAL = ?)"
             Dim Valores As New List(Of Object) From {CodigoProduto}
 
-            If Filtrar_Filial AndAlso IsNumeric(ed_Filial.Text) Then
-                Condicao &= " AND (CD_FILIAL = ?)"
-                Valores.Add(CLng(ed_Filial.Text))
-            End If
+            If Filtrar_Filial Then Condicao &= Filtro_Filiais("CD_FILIAL", Valores)
 
             If IsDate(txt_DtEmissao_Fim.Text) Then
                 Condicao &= " AND (CONVERT(VARCHAR, " & Campo_Data & ", 23) BETWEEN ? AND ?)"
@@ -85,6 +82,19 @@ Partial Public Class frm_Compras_Sugestao
                                  vbNullString)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' The branch filter of the history tabs: the codes of ed_Filial, one or several separated by ";", each added
+    ''' to Valores as a parameter; none when a part is not a number (an empty field filters no branch).
+    ''' </summary>
+    Private Function Filtro_Filiais(ByVal Coluna As String, ByVal Valores As List(Of Object)) As String
+        Dim Codigos() As String = ed_Filial.Text.Split(";"c)
+        If Not Array.TrueForAll(Codigos, Function(c) IsNumeric(c)) Then Return ""
+        For Each Codigo As String In Codigos
+            Valores.Add(CLng(Codigo))
+        Next
+        Return " AND (" & Coluna & " IN (" & String.Join(", ", Codigos.Select(Function(c) "?")) & "))"
+    End Function
 
     Private Sub GetRequisicao(ByVal CodigoProduto As Long)
         Carregar_Historico_Produto("Requisições", "SEL_PESQUISA_HISTORICO_MATERIAIS_REQUISICAO", "DT_EMISSAO", True, CodigoProduto, Bs_Requisicao, dgv_Requisicoes)
@@ -134,10 +144,7 @@ Partial Public Class frm_Compras_Sugestao
                                 "FROM TBL_MATERIAIS_CONTAGEM_ESTOQUE ESTOQUE WHERE ESTOQUE.CD_STATUS = 2 AND ESTOQUE.CD_EMPRESA = ?"
             Dim Valores As New List(Of Object) From {Variaveis.Codigo_Empresa}
 
-            If IsNumeric(ed_Filial.Text) Then
-                Sql &= " AND ESTOQUE.CD_FILIAL = ?"
-                Valores.Add(CLng(ed_Filial.Text))
-            End If
+            Sql &= Filtro_Filiais("ESTOQUE.CD_FILIAL", Valores)
 
             If IsDate(txt_DtEmissao_Fim.Text) Then
                 Sql &= " AND (CONVERT(VARCHAR, ESTOQUE.DT_LANCAMENTO, 23) BETWEEN ? AND ?)"
@@ -169,8 +176,8 @@ Partial Public Class frm_Compras_Sugestao
             Application.DoEvents()
 
             Dim Condicionais As String = String.Format("(TBL_MATERIAIS_KARDEX_ESTOQUE_LOTES.CD_EMPRESA = {0}){1}", Variaveis.Codigo_Empresa, vbNewLine)
-            If IsNumeric(ed_Filial.Text) Then
-                Condicionais += String.Format(" AND (TBL_MATERIAIS_KARDEX_ESTOQUE_LOTES.CD_FILIAL = {0}){1}", CLng(ed_Filial.Text), vbNewLine)
+            If Array.TrueForAll(ed_Filial.Text.Split(";"c), Function(c) IsNumeric(c)) Then
+                Condicionais += String.Format(" AND (TBL_MATERIAIS_KARDEX_ESTOQUE_LOTES.CD_FILIAL IN ({0})){1}", String.Join(", ", ed_Filial.Text.Split(";"c).Select(Function(c) CLng(c))), vbNewLine)
             End If
             Condicionais += String.Format(" AND (TBL_MATERIAIS_KARDEX_ESTOQUE_LOTES.CD_MATERIAL = {0}){1}", CodigoProduto, vbNewLine)
 
@@ -196,10 +203,7 @@ Partial Public Class frm_Compras_Sugestao
 
             Dim Sql As String = "SELECT CD_MATERIAL, DS_MATERIAL, DS_UNIDADE, VL_ULTIMA_VENDA FROM DBO.SEL_PESQUISA_VALOR_ULTIMA_VENDA_PRODUTO WHERE (CD_EMPRESA = ?)"
             Dim Valores As New List(Of Object) From {Variaveis.Codigo_Empresa}
-            If IsNumeric(ed_Filial.Text) Then
-                Sql &= " AND (CD_FILIAL = ?)"
-                Valores.Add(CLng(ed_Filial.Text))
-            End If
+            Sql &= Filtro_Filiais("CD_FILIAL", Valores)
 
             Procedures.Loading_Inicia(False)
             Bs_Produtos_Ult_Vendas.DataSource = Tabela_Historico(Executar_Consulta(Sql, Valores.ToArray()))

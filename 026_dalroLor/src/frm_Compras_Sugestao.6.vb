@@ -242,8 +242,8 @@ Partial Public Class frm_Compras_Sugestao
                 strSql = strSql & " AND (CD_FORNECEDOR = " & txt_Fornecedor_Principal.Text & ")"
             End If
 
-            If IsNumeric(ed_Filial.Text) Then
-                strSql = strSql & " AND (CD_FILIAL = " & ed_Filial.Text & ")"
+            If Array.TrueForAll(ed_Filial.Text.Split(";"c), Function(c) IsNumeric(c)) Then
+                strSql = strSql & " AND (CD_FILIAL IN (" & ed_Filial.Text.Replace(";", ",") & "))"
             End If
 
             strSql = strSql & " AND (CD_MATERIAL = " & _codigoMaterial & ")"
@@ -302,8 +302,8 @@ Partial Public Class frm_Compras_Sugestao
 
             strSql = "(CD_SOLICITACAO > 0)"
 
-            If IsNumeric(ed_Filial.Text) Then
-                strSql = strSql & " AND (CD_FILIAL = " & ed_Filial.Text & ")"
+            If Array.TrueForAll(ed_Filial.Text.Split(";"c), Function(c) IsNumeric(c)) Then
+                strSql = strSql & " AND (CD_FILIAL IN (" & ed_Filial.Text.Replace(";", ",") & "))"
             End If
 
             strSql = strSql & " AND (CD_MATERIAL = " & _codigoMaterial & ")"
@@ -358,8 +358,8 @@ Partial Public Class frm_Compras_Sugestao
 
             strSql = "(CD_LANCAMENTO > 0)"
 
-            If IsNumeric(ed_Filial.Text) Then
-                strSql = strSql & " AND (CD_FILIAL = " & ed_Filial.Text & ")"
+            If Array.TrueForAll(ed_Filial.Text.Split(";"c), Function(c) IsNumeric(c)) Then
+                strSql = strSql & " AND (CD_FILIAL IN (" & ed_Filial.Text.Replace(";", ",") & "))"
             End If
 
             strSql = strSql & " AND (CD_MATERIAL = " & _codigoMaterial & ")"
@@ -423,8 +423,8 @@ Partial Public Class frm_Compras_Sugestao
 
             strSql = "(CD_NOTA > 0)"
 
-            If IsNumeric(ed_Filial.Text) Then
-                strSql = strSql & " AND (CD_FILIAL = " & ed_Filial.Text & ")"
+            If Array.TrueForAll(ed_Filial.Text.Split(";"c), Function(c) IsNumeric(c)) Then
+                strSql = strSql & " AND (CD_FILIAL IN (" & ed_Filial.Text.Replace(";", ",") & "))"
             End If
 
             strSql = strSql & " AND (CD_MATERIAL = " & _codigoMaterial & ")"
@@ -480,8 +480,8 @@ Partial Public Class frm_Compras_Sugestao
 
             strSql = "(CD_ORCAMENTO > 0)"
 
-            If IsNumeric(ed_Filial.Text) Then
-                strSql = strSql & " AND (CD_FILIAL = " & ed_Filial.Text & ")"
+            If Array.TrueForAll(ed_Filial.Text.Split(";"c), Function(c) IsNumeric(c)) Then
+                strSql = strSql & " AND (CD_FILIAL IN (" & ed_Filial.Text.Replace(";", ",") & "))"
             End If
 
             strSql = strSql & " AND (CD_MATERIAL = " & _codigoMaterial & ")"
