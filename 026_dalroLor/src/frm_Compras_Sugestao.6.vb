@@ -236,10 +236,10 @@ Partial Public Class frm_Compras_Sugestao
 
             strSql = "(CD_COTACAO > 0)"
 
-            ' The supplier filter is applied only on the quotation tab, and only when the field
-            ' holds a single numeric code.
-            If IsNumeric(txt_Fornecedor_Principal.Text) Then
-                strSql = strSql & " AND (CD_FORNECEDOR = " & txt_Fornecedor_Principal.Text & ")"
+            ' The supplier filter is applied only on the quotation tab, and only when every code of
+            ' the field (one, or several separated by ";") is numeric.
+            If Array.TrueForAll(txt_Fornecedor_Principal.Text.Split(";"c), Function(c) IsNumeric(c)) Then
+                strSql = strSql & " AND (CD_FORNECEDOR IN (" & txt_Fornecedor_Principal.Text.Replace(";", ",") & "))"
             End If
 
             If Array.TrueForAll(ed_Filial.Text.Split(";"c), Function(c) IsNumeric(c)) Then
