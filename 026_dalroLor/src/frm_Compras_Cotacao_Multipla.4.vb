@@ -111,14 +111,15 @@ Partial Public Class frm_Compras_Cotacao_Multipla
                     Ds_Destinatario = Rst.Fields("DS_FORNECEDOR").Value
                     Ds_Email_Destinatario = Rst.Fields("DS_EMAIL_FORNECEDOR").Value
 
-                    Filial_Nome = Rst.Fields("DS_FILIAL").Value
-                    Filial_DDD = Rst.Fields("NR_DDD_FILIAL").Value
-                    Filial_Fone = Rst.Fields("NR_TELEFONE_FILIAL").Value
-                    Filial_CNPJ = Rst.Fields("NR_CPFCNPJ_FILIAL").Value
-                    Filial_Cidade = Rst.Fields("DS_CIDADE_FILIAL").Value
-                    Filial_Estado = Rst.Fields("DS_UF_FILIAL").Value
+                    Filial_Nome = Rst.Fields("DS_FILIAL").Value & ""
+                    Filial_DDD = Rst.Fields("NR_DDD_FILIAL").Value & ""
+                    Filial_Fone = Rst.Fields("NR_TELEFONE_FILIAL").Value & ""
+                    Filial_CNPJ = Rst.Fields("NR_CPFCNPJ_FILIAL").Value & ""
+                    Filial_Cidade = Rst.Fields("DS_CIDADE_FILIAL").Value & ""
+                    Filial_Estado = Rst.Fields("DS_UF_FILIAL").Value & ""
                 Else
                     MsgBox("EMAIL DO FORNECEDOR: " & Rst.Fields("CD_FORNECEDOR").Value & " - " & Rst.Fields("DS_FORNECEDOR").Value & " não configurado! Email não pode ser Enviado!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                    Rst.Close()
                     Exit Sub
                 End If
 
@@ -384,6 +385,7 @@ Partial Public Class frm_Compras_Cotacao_Multipla
 
             End If
 
+            Call Fechar_Recordset(Rst)
             Rst = Nothing
 
         Catch ex As Exception
