@@ -356,7 +356,7 @@ Partial Public Class frm_Compras_Cotacao_Itens
             ds = New Data.DataSet
             ds = Get_Configuracoes_Padrao_Sistema()
 
-            If ds.Tables.Count > 0 AndAlso ds.Tables(0).Rows.Count > 0 Then
+            If ds.Tables.Count > 0 AndAlso ds.Tables(0).Rows.Count > 0 AndAlso ds.Tables(0).Rows(0).Item("X_PESQUISA_CODIGO_IDENTIFICACAO_VINCULADOS").ToString <> "" Then
                 X_Pesquisa_Cod_Identificacao_Vinculado = ds.Tables(0).Rows(0).Item("X_PESQUISA_CODIGO_IDENTIFICACAO_VINCULADOS").ToString
             End If
 
