@@ -165,8 +165,8 @@ Partial Public Class frm_Compras_Cotacao
         If Ds_Config.Tables.Count > 0 AndAlso Ds_Config.Tables(0).Rows.Count > 0 Then
             ' The column is turned into text and then into a Boolean by VB's implicit conversion,
             ' so text such as "True", "False" or a number is accepted.
-            X_Gerar_Ordem_Compra_Cotacao_SEM_Autorizacao = Ds_Config.Tables(0).Rows(0)("X_GERAR_ORDEM_COMPRA_COTACAO_SEM_AUTORIZACAO").ToString
-            gerarObservacoesAutomaticasCotacaoCompra = Ds_Config.Tables(0).Rows(0)("X_GERAR_OBSERVACOES_AUTOMATICAS_COTACAO_COMPRA").ToString
+            If Not IsDBNull(Ds_Config.Tables(0).Rows(0)("X_GERAR_ORDEM_COMPRA_COTACAO_SEM_AUTORIZACAO")) Then X_Gerar_Ordem_Compra_Cotacao_SEM_Autorizacao = Ds_Config.Tables(0).Rows(0)("X_GERAR_ORDEM_COMPRA_COTACAO_SEM_AUTORIZACAO").ToString
+            If Not IsDBNull(Ds_Config.Tables(0).Rows(0)("X_GERAR_OBSERVACOES_AUTOMATICAS_COTACAO_COMPRA")) Then gerarObservacoesAutomaticasCotacaoCompra = Ds_Config.Tables(0).Rows(0)("X_GERAR_OBSERVACOES_AUTOMATICAS_COTACAO_COMPRA").ToString
         End If
     End Sub
 
