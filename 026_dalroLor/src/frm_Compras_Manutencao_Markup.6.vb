@@ -234,12 +234,12 @@ Partial Public Class frm_Compras_Manutencao_Markup
                     If Not IsDBNull(.Fields("NR_LUCRO_ESTIMADO").Value) AndAlso CDbl(.Fields("NR_LUCRO_ESTIMADO").Value) > 0 Then
                         ''Carrega Pr_Lucro_Estimado
                         Pr_Lucro_Estimado = .Fields("NR_LUCRO_ESTIMADO").Value
-                        Dim Pr_Mim As String = .Fields("NR_LUCRO_MINIMO_ESTIMADO").Value
+                        Dim Pr_Mim As String = .Fields("NR_LUCRO_MINIMO_ESTIMADO").Value & ""
                         '' Carrega Indice Lucro Estimado Subgrupo.
                     ElseIf Not IsDBNull(.Fields("NR_LUCRO_ESTIMADO_SUBGRUPO").Value) AndAlso CDbl(.Fields("NR_LUCRO_ESTIMADO_SUBGRUPO").Value) > 0 Then
                         ''Carrega Pr_Lucro_Estimado
                         Pr_Lucro_Estimado = .Fields("NR_LUCRO_ESTIMADO_SUBGRUPO").Value
-                        Dim Pr_Mim As String = .Fields("NR_LUCRO_MINIMO_ESTIMADO_SUBGRUPO").Value
+                        Dim Pr_Mim As String = .Fields("NR_LUCRO_MINIMO_ESTIMADO_SUBGRUPO").Value & ""
                     Else
                         '' Carrega Estimado da Configuração Markup.
                         frm_Principal.st_Status.Text = "Aguarde... Pesquisando Lucro Estimado Markup."
