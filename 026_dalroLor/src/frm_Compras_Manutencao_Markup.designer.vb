@@ -503,7 +503,7 @@ Partial Class frm_Compras_Manutencao_Markup
         '
         'X_ATUALIZA_TBL_PREC
         '
-        Me.X_ATUALIZA_TBL_PREC.DataPropertyName = "X_ATUALIZA_TBL_PREC"
+        Me.X_ATUALIZA_TBL_PREC.DataPropertyName = "X_ATUALIZA_TBL_PRECO"
         Me.X_ATUALIZA_TBL_PREC.HeaderText = "Atualiza Preço"
         Me.X_ATUALIZA_TBL_PREC.Name = "X_ATUALIZA_TBL_PREC"
         Me.X_ATUALIZA_TBL_PREC.ReadOnly = True
