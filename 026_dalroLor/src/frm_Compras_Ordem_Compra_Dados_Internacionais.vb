@@ -541,7 +541,7 @@ Public Class frm_Compras_Ordem_Compra_Dados_Internacionais
                 ' No row means the ID does not exist or belongs to another user this permission
                 ' hides. The form then goes to view mode with nothing loaded.
                 If .RecordCount <= 0 Then
-                    Call Loading_Principal(False)
+                    Call Loading_Fim(False)
                     Call Controla_Botoes(4)
 
                     Exit Sub
@@ -592,7 +592,7 @@ Public Class frm_Compras_Ordem_Compra_Dados_Internacionais
                 If IsDBNull(.Fields("DS_LOGINAT").Value) = False Then lbl_UsuarioAt.Text = .Fields("DS_LOGINAT").Value
             End With
 
-            Call Loading_Principal(False)
+            Call Loading_Fim(False)
 
             ' Mode 4 snapshots the loaded values and, when an earlier snapshot exists, logs the
             ' difference.

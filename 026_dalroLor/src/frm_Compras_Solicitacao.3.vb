@@ -183,7 +183,7 @@ Partial Public Class frm_Compras_Solicitacao
 
                 ' No matching row leaves the fields untouched and only resets the buttons.
                 If .RecordCount <= 0 Then
-                    Loading_Principal(False)
+                    Loading_Fim(False)
                     Controla_Botoes(Principal_Botao.Localizar)
                     Exit Sub
                 End If
@@ -261,7 +261,7 @@ Partial Public Class frm_Compras_Solicitacao
                     lbl_Obra.Text = .Fields("DS_OBRA").Value
                 End If
 
-                Loading_Principal(False)
+                Loading_Fim(False)
 
                 ' Closed after reading, and Gravar reopens it with its own query for the save.
                 .Close()
