@@ -71,8 +71,7 @@ Partial Public Class frm_Contratos_Gestao_Valores_Variaveis
                 If IsDate(.Fields("DT_CADASTRO").Value) Then lbl_DtCadastro.Text = .Fields("DT_CADASTRO").Value
                 If IsDate(.Fields("DT_ATUALIZACAO").Value) Then lbl_DtAtualizacao.Text = .Fields("DT_ATUALIZACAO").Value
                 If Not IsDBNull(.Fields("CD_VENDEDOR").Value) Then txt_Vendedor.Text = .Fields("CD_VENDEDOR").Value
-                ' The seller name is read only when a seller code exists. It is tested on
-                ' CD_VENDEDOR, not on DS_VENDEDOR.
+                ' The seller name is read only when a seller code and a name exist.
                 If Not IsDBNull(.Fields("CD_VENDEDOR").Value) AndAlso Not IsDBNull(.Fields("DS_VENDEDOR").Value) Then lbl_Vendedor.Text = .Fields("DS_VENDEDOR").Value
                 If Not IsDBNull(.Fields("DS_CODIGO_AUXILIAR").Value) Then txt_Codigo_Auxiliar.Text = .Fields("DS_CODIGO_AUXILIAR").Value
                 If Not IsDBNull(.Fields("CD_CONTRATO").Value) Then codigoContrato = .Fields("CD_CONTRATO").Value
