@@ -6,8 +6,6 @@ Partial Public Class frm_Compras_Cotacao
 
     Private Sub Gerar_Ordem_Compra()
 
-        Dim bTransacao As Boolean = False
-
         Try
 
             Call CarregarConfiguracoesCompras()
@@ -169,7 +167,6 @@ Partial Public Class frm_Compras_Cotacao
             Application.DoEvents()
 
             If Not Transacao_Iniciar(Me) Then Exit Sub
-            bTransacao = True
 
             ' The column list and the SELECT list match by position, so both must change together.
             ' The supplier goes into CD_ENTIDADE, the requester into DS_SOLICITANTE, and origin 23
@@ -430,7 +427,6 @@ Partial Public Class frm_Compras_Cotacao
                 Call Transacao_Cancelar(Me)
                 Exit Sub
             End If
-            bTransacao = False
 
             MsgBox("ORDEM DE COMPRA GERADA COM SUCESSO!", MsgBoxStyle.Information, My.Application.Info.Title)
             ' The quotation is reloaded first to show its new status. Codigo_Pesquisado is then
@@ -462,7 +458,7 @@ Partial Public Class frm_Compras_Cotacao
 
             ' Any failure ends the run here. Order rows written since the header insert are rolled
             ' back; staging rows are not removed in this method.
-            If bTransacao = True Then Call Transacao_Cancelar(Me)
+            Call Transacao_Cancelar(Me)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 
         End Try

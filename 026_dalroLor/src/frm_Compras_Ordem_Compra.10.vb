@@ -233,7 +233,6 @@ Partial Public Class frm_Compras_Ordem_Compra
                 If Transportador.RecordCount = 0 Then
                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_Transportador, "Nenhum Transportador com este Código", ErrorIconAlignment.MiddleLeft)
                     txt_Transportador.Focus()
-                    Transportador.Close()
                     Exit Sub
                 Else
                     If Transportador.Fields("X_ATIVO").Value = 0 Then

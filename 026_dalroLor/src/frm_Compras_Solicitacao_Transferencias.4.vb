@@ -36,7 +36,6 @@ Partial Public Class frm_Compras_Solicitacao_Transferencias
                 strSql = String.Empty
 
                 If .RecordCount <= 0 Then
-                    Call Loading_Principal(False)
                     Call Loading_Fim()
                     frm_Principal.st_Status.Text = "Pronto."
                     Exit Sub

@@ -253,7 +253,7 @@ Partial Public Class frm_Contratos_Gestao
                             ElseIf St_Obs_Titulo.Replace(" ", ";").IndexOf(";" & .Fields("CD_CONTRATO").Value & ";") < 0 Then
                                 St_Obs_Titulo = St_Obs_Titulo & .Fields("CD_CONTRATO").Value & ";"
                                 If CDbl(.Fields("CD_CONTRATO").Value) > 0 Then
-                                    ConexaoBd.CnBanco.Execute("INSERT INTO DBO.TBL_CONTRATOS_GESTAO_NOTAS(CD_CONTRATO, CD_LANCAMENTO_FATURAMENTO) VALUES (" & .Fields("CD_CONTRATO").Value & ", " & Cod_Titulo & ")")
+                                    Executar_Consulta("INSERT INTO DBO.TBL_CONTRATOS_GESTAO_NOTAS(CD_CONTRATO, CD_LANCAMENTO_FATURAMENTO) VALUES (?, ?)", CLng(.Fields("CD_CONTRATO").Value), Cod_Titulo)
                                 End If
                             End If
 

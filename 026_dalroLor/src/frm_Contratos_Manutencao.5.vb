@@ -414,9 +414,8 @@ Partial Public Class frm_Contratos_Manutencao
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
 
-    Private Sub txt_DtEmissao_Inicial_Validating(sender As System.Object, e As System.ComponentModel.CancelEventArgs) Handles txt_DtEmissao_Inicial.Validating, txtPeriodoAtualizacao.Validating
+    Private Sub txt_DtEmissao_Inicial_Validating(sender As System.Object, e As System.ComponentModel.CancelEventArgs) Handles txt_DtEmissao_Inicial.Validating
         Try
-            If sender IsNot txt_DtEmissao_Inicial Then Exit Sub
             ' A valid initial date is copied into the final date, replacing any final date already
             ' typed. Clearing the initial date also clears the final one.
             If Trim(txt_DtEmissao_Inicial.Text) <> "" Then
