@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports dalroLor
 
 ''' <summary>
@@ -6,12 +5,6 @@ Imports dalroLor
 ''' schema of this test in the PostgreSQL test database (SQL Server's dialect translated: DBO.).
 ''' </summary>
 Public Class Contabil_Cadastros_Tests
-
-    ''' <summary>Whether the main window's menu is enabled (Loading_Inicia disables it, Loading_Fim enables it).</summary>
-    Private Function Menu_Ativo() As Boolean
-        Dim Menu = CType(GetType(frm_Principal).GetProperty("menu", BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Tela_Teste.Principal()), MenuStrip)
-        Return Menu.Enabled
-    End Function
 
     ''' <summary>
     ''' History 5 is stored: loading it (as a search or a save does) ends the loading state, so the main menu is
@@ -36,7 +29,7 @@ Public Class Contabil_Cadastros_Tests
                     Tela_Teste.Definir(Tela, "TbHistoricos", Historicos)
                     Variaveis.Codigo_Pesquisado = 5
                     Tela_Teste.Chamar(Tela, "Localizar")
-                    Ativo = Menu_Ativo()
+                    Ativo = Tela_Teste.Achar(Of MenuStrip)(CType(Tela_Teste.Principal(), Form), "menu").Enabled
                 End Using
             End Sub)
         Assert.Empty(Mostradas)
