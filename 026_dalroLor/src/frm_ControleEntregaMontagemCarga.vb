@@ -463,8 +463,8 @@ Public Class frm_ControleEntregaMontagemCarga
                 Str_Filtro &= $" {If(usuario.Administrador, "", $"AND SEL_ENTREGAS.CD_FILIAL = {Codigo_Filial}")}"
             End If
             If Me.txt_Cliente.Text <> "" Then
-                ' Only digits are kept, so the whole text is read as one client code.
-                Str_Filtro &= " AND SEL_ENTREGAS.CD_CLIENTE = " & New String(txt_Cliente.Text.Where(Function(caractere) Char.IsDigit(caractere)).ToArray()) & ""
+                ' Each ";"-separated part keeps only its digits, so a list of codes becomes an IN list.
+                Str_Filtro &= " AND SEL_ENTREGAS.CD_CLIENTE IN (" & String.Join(",", txt_Cliente.Text.Split(";"c).Select(Function(parte) New String(parte.Where(Function(caractere) Char.IsDigit(caractere)).ToArray())).Where(Function(parte) parte <> "")) & ")"
             End If
             ' The range needs both dates and covers whole days, from 00:00:00 on the first to
             ' 23:59:59 on the last. If either date is not valid, the main form's period is used
@@ -472,7 +472,7 @@ Public Class frm_ControleEntregaMontagemCarga
             If IsDate(Me.txt_Data_Inicial.Text) And IsDate(Me.txt_Data_Final.Text) Then
                 Str_Filtro &= " AND SEL_ENTREGAS.DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & Format(CDate(Me.txt_Data_Inicial.Text), "yyyy-MM-dd") + " 00:00:00" & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(Me.txt_Data_Final.Text), "yyyy-MM-dd") + " 23:59:59" & "', 102)"
             ElseIf IsDate(Mid(frm_Principal.st_Periodo.Text, 1, 10)) And IsDate(Mid(frm_Principal.st_Periodo.Text, 14, 24)) Then
-                Str_Filtro &= " AND SEL_ENTREGAS.DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & Format(CDate(Mid(frm_Principal.st_Periodo.Text, 1, 10)), "yyyy-MM-dd") + "', 102) AND CONVERT(DATETIME, '" & Format(CDate(Mid(frm_Principal.st_Periodo.Text, 14, 24)), "yyyy-MM-dd") + "', 102)"
+                Str_Filtro &= " AND SEL_ENTREGAS.DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & Format(CDate(Mid(frm_Principal.st_Periodo.Text, 1, 10)), "yyyy-MM-dd") + "', 102) AND CONVERT(DATETIME, '" & Format(CDate(Mid(frm_Principal.st_Periodo.Text, 14, 24)), "yyyy-MM-dd") + " 23:59:59" & "', 102)"
             End If
             ' A document bound given alone is ignored. Both bounds must be numeric for the range
             ' to apply.
@@ -482,9 +482,9 @@ Public Class frm_ControleEntregaMontagemCarga
             If IsNumeric(Me.txt_Lancamento.Text) Then
                 Str_Filtro &= " AND SEL_ENTREGAS.CD_LANCAMENTO = " & txt_Lancamento.Text & " "
             End If
-            ' Only digits and commas survive, so "1,2,5" becomes IN( 1,2,5). Any other separator
-            ' is stripped out.
-            Dim filiais As String = New String(txt_Filial.Text.Where(Function(caractere) Char.IsDigit(caractere) OrElse caractere = ","c).ToArray())
+            ' Codes separated by ";" or "," keep only their digits, so "1;2;5" becomes IN( 1,2,5).
+            ' Any other character is stripped out.
+            Dim filiais As String = String.Join(",", txt_Filial.Text.Split(";"c, ","c).Select(Function(parte) New String(parte.Where(Function(caractere) Char.IsDigit(caractere)).ToArray())).Where(Function(parte) parte <> ""))
             If IsNumeric(txt_Filial.Text) Then
                 Str_Filtro &= " AND SEL_ENTREGAS.CD_FILIAL IN( " & filiais & ")"
             ElseIf txt_Filial.Text <> "" Then
@@ -638,7 +638,7 @@ Public Class frm_ControleEntregaMontagemCarga
 
     ''' <summary>
     ''' Takes every item of the unticked document out of both the items grid and the load. Rows are
-    ''' matched on launch code and material.
+    ''' matched on launch code, material and origin.
     ''' </summary>
     Private Sub RemoverItensVenda(ByVal cdLancamento As Integer, origem As String)
         Try
@@ -660,13 +660,13 @@ Public Class frm_ControleEntregaMontagemCarga
                 While Not TbPesquisa.EOF
                     ' The loop runs backwards so a removal does not shift rows not yet visited.
                     For i As Integer = dgv_Pesquisa_Itens.Rows.Count - 1 To 0 Step -1
-                        If dgv_Pesquisa_Itens.Rows(i).Cells("colCD_LANCAMENTO_ITEM").Value = cdLancamento And TbPesquisa.Fields("CD_MATERIAL").Value = dgv_Pesquisa_Itens.Rows(i).Cells("colCD_MATERIAL").Value Then
+                        If dgv_Pesquisa_Itens.Rows(i).Cells("colCD_LANCAMENTO_ITEM").Value = cdLancamento And TbPesquisa.Fields("CD_MATERIAL").Value = dgv_Pesquisa_Itens.Rows(i).Cells("colCD_MATERIAL").Value And dgv_Pesquisa_Itens.Rows(i).Cells("colOrigem").Value = origem Then
                             dgv_Pesquisa_Itens.Rows.Remove(dgv_Pesquisa_Itens.Rows(i))
                         End If
                     Next
 
                     For i As Integer = dgv_Carga.Rows.Count - 1 To 0 Step -1
-                        If dgv_Carga.Rows(i).Cells("colCD_LANCAMENTOCARGA").Value = cdLancamento And TbPesquisa.Fields("CD_MATERIAL").Value = dgv_Carga.Rows(i).Cells("colCD_MATERIALCARGA").Value Then
+                        If dgv_Carga.Rows(i).Cells("colCD_LANCAMENTOCARGA").Value = cdLancamento And TbPesquisa.Fields("CD_MATERIAL").Value = dgv_Carga.Rows(i).Cells("colCD_MATERIALCARGA").Value And dgv_Carga.Rows(i).Cells("colOrigemCarga").Value = origem Then
                             dgv_Carga.Rows.Remove(dgv_Carga.Rows(i))
                         End If
                     Next
@@ -766,6 +766,7 @@ Public Class frm_ControleEntregaMontagemCarga
             ElseIf e.FormattedValue > CDec(Me.dgv_Pesquisa_Itens.CurrentRow.Cells.Item("colNR_QUANTIDADE_DISPONIVEL_CARGA").Value) Then
                 Me.dgv_Pesquisa_Itens.CurrentRow.Cells.Item("colNR_QUANTIDADE_RESTANTE").ErrorText = "A quantidade entregue não pode ser maior que a quantidade disponível para carga!"
                 Me.dgv_Pesquisa_Itens.CancelEdit()
+                Exit Sub
             End If
             If IsNumeric(e.FormattedValue) Then
                 ' Numeric entries are stored as N4 text. The add buttons read them back with CDec
@@ -851,7 +852,8 @@ Public Class frm_ControleEntregaMontagemCarga
 
     ''' <summary>
     ''' Moves the selected items into the load using the same four-key duplicate check. Every
-    ''' selected row then leaves the items grid, including any already found in the load.
+    ''' selected row with a positive Qtde. Entregar then leaves the items grid, including any
+    ''' already found in the load.
     ''' </summary>
     Private Sub btnAdicionarSelecionados_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdicionarSelecionados.Click
         Dim achou As Boolean = False
@@ -865,14 +867,14 @@ Public Class frm_ControleEntregaMontagemCarga
                     End If
                 Next
             End If
-            If Not achou Then
-                dgv_Carga.Rows.Add(linha.Cells("colCD_LANCAMENTO_ITEM").Value, linha.Cells("colNR_DOCUMENTO_ITEM").Value, linha.Cells("colCD_MATERIAL").Value, linha.Cells("colCD_CODBARRA").Value, linha.Cells("colDT_EMISSAO_ITEM").Value, linha.Cells("colDS_MATERIAL").Value, linha.Cells("colDS_UNIDADE").Value, linha.Cells("colOBS_MATERIAL").Value, linha.Cells("colNR_QUANTIDADE").Value, linha.Cells("colNR_QUANTIDADE_ENTREGUE").Value, linha.Cells("colNR_QUANTIDADE_RESTANTE").Value, linha.Cells("colNR_QUANTIDADE_DISPONIVEL_CARGA").Value, linha.Cells("colCD_ITEM").Value, "0", linha.Cells("colOrigem").Value)
+            If Not achou AndAlso CDec(linha.Cells("colNR_QUANTIDADE_RESTANTE").Value) > 0 Then
+                dgv_Carga.Rows.Add(linha.Cells("colCD_LANCAMENTO_ITEM").Value, linha.Cells("colNR_DOCUMENTO_ITEM").Value, linha.Cells("colCD_MATERIAL").Value, linha.Cells("colCD_CODBARRA").Value, linha.Cells("colDT_EMISSAO_ITEM").Value, linha.Cells("colDS_MATERIAL").Value, linha.Cells("colDS_UNIDADE").Value, linha.Cells("colOBS_MATERIAL").Value, linha.Cells("colNR_QUANTIDADE").Value, linha.Cells("colNR_QUANTIDADE_ENTREGUE").Value, linha.Cells("colNR_QUANTIDADE_RESTANTE").Value, linha.Cells("colNR_QUANTIDADE_DISPONIVEL_CARGA").Value, linha.Cells("colCD_ITEM").Value, linha.Cells("colNR_QUANTIDADE_TRANSITO").Value, linha.Cells("colOrigem").Value)
             End If
         Next
         ' Removal waits until after the copy loop, because removing rows while enumerating
         ' SelectedRows would change that collection mid-loop.
         For Each l As DataGridViewRow In dgv_Pesquisa_Itens.SelectedRows
-            dgv_Pesquisa_Itens.Rows.Remove(l)
+            If CDec(l.Cells("colNR_QUANTIDADE_RESTANTE").Value) > 0 Then dgv_Pesquisa_Itens.Rows.Remove(l)
         Next
     End Sub
 
