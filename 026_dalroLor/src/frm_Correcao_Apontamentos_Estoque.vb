@@ -613,6 +613,7 @@ Public Class frm_Correcao_Apontamentos_Estoque
             If IsDate(txt_DtLancamento.Text) = False Then Call Provider_Erro(frm_Principal.ErrorProvider, txt_DtLancamento, "Data de Lançamento é Obrigatória.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
             If IsNumeric(txt_Produto.Text) = False Then Call Provider_Erro(frm_Principal.ErrorProvider, txt_Produto, "Produto é Obrigatório.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
             If IsDate(txt_DtInicial.Text) = False Then Call Provider_Erro(frm_Principal.ErrorProvider, txt_DtInicial, "Data Inicial é Obrigatório.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
+            If cmb_Origem.Text = "" Then Call Provider_Erro(frm_Principal.ErrorProvider, cmb_Origem, "Origem é Obrigatória.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
             If CDbl(txt_NrQuantidade_Positiva.Text) > 0 And CDbl(txt_NrQuantidade_Negativa.Text) > 0 Then
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_NrQuantidade_Negativa, "Informe apenas um: Quantidade Negativa ou Positiva.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_NrQuantidade_Positiva, "Informe apenas um: Quantidade Negativa ou Positiva.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
@@ -1304,6 +1305,11 @@ Public Class frm_Correcao_Apontamentos_Estoque
             If Me.txt_Filial.Text = txt_DescCampo Then Exit Sub
 
             If IsNumeric(txt_Filial.Text) = True Then
+
+                If IsNumeric(txt_Empresa.Text) = False Then
+                    Call Provider_Erro(frm_Principal.ErrorProvider, txt_Filial, "Informe a Empresa.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
+                    Exit Sub
+                End If
 
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Filial."
                 Application.DoEvents()
