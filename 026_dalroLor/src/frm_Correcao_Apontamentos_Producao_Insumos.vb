@@ -151,7 +151,7 @@ Public Class frm_Correcao_Apontamentos_Producao_Insumos
     Private Sub Alterar()
         Try
             If btn_Editar.Enabled = False Then Exit Sub
-            If Verifica_Dias_Alterar_Dados(Me, ed_DtCadastro.Text) = False Then Exit Sub
+            If Verifica_Dias_Alterar_Dados(Me, lbl_DtCadastro.Text) = False Then Exit Sub
             Controla_Botoes(3)
             If txt_Produto.Enabled = True Then txt_Produto.Focus()
             st_Status.Text = "Pronto."
