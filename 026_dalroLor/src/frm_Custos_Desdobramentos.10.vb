@@ -208,6 +208,7 @@ Partial Public Class frm_Custos_Desdobramentos
     End Sub
 
     Private Sub txt_Veiculo_Validating(sender As Object, e As CancelEventArgs) Handles txt_Veiculo.Validating
+        Dim Registro As ADODB.Recordset = Nothing
         Try
             ' Validation is skipped entirely while the box still holds txt_DescCampo.
             If txt_Veiculo.Text = txt_DescCampo Then
@@ -221,7 +222,7 @@ Partial Public Class frm_Custos_Desdobramentos
                 ' Lets the status text repaint before the query blocks the UI thread.
                 Call Application.DoEvents()
 
-                Dim Registro As ADODB.Recordset = New ADODB.Recordset
+                Registro = New ADODB.Recordset
                 Dim SQL As String
 
                 With Registro
@@ -279,6 +280,7 @@ Partial Public Class frm_Custos_Desdobramentos
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_Veiculo, "", ErrorIconAlignment.MiddleLeft)
             End If
         Catch ex As Exception
+            Fechar_Recordset(Registro)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
