@@ -18,14 +18,14 @@ Partial Public Class frm_Custos_Desdobramentos
 
 #Region "Rotinas Diversas"
     Private Sub btn_Copiar_Demais_Parcelas_Click(sender As System.Object, e As System.EventArgs) Handles btn_Copiar_Demais_Parcelas.Click
+        Dim Rec_Pesquisa As ADODB.Recordset = Nothing
+        Dim Rec_Parcelas As ADODB.Recordset = Nothing
+        Dim Rec_UpDate As ADODB.Recordset = Nothing
         Try
             '---------------------------------------------------------------------------------
             ' DUPLICAR DESDOBRAMENTO PARA AS DEMAIS PARCELAS
             '---------------------------------------------------------------------------------
             Dim Nr_Parcela As String = ""
-            Dim Rec_Pesquisa As ADODB.Recordset
-            Dim Rec_Parcelas As ADODB.Recordset
-            Dim Rec_UpDate As ADODB.Recordset
             Dim Localizar As String
 
             '---------------------------------------------------------------------------------
@@ -124,6 +124,7 @@ Partial Public Class frm_Custos_Desdobramentos
                                     '---------------------------------------------------------------------------------
                                     ' Varrer as Parcelas
                                     '---------------------------------------------------------------------------------
+                                    ConexaoBd.CnBanco.BeginTrans()
                                     Do While .EOF = False
 
                                         '---------------------------------------------------------------------------------
@@ -156,7 +157,8 @@ Partial Public Class frm_Custos_Desdobramentos
 
                                             ' Competence is the target instalment's due date as
                                             ' MM/yyyy. A null or non-date due date makes CDate
-                                            ' throw, which ends the copy partway.
+                                            ' throw, which ends the copy and undoes the rows
+                                            ' already written.
                                             Rec_UpDate.Fields("DT_COMPETENCIA").Value = Format(CDate(Rec_Parcelas.Fields("DT_VENCIMENTO").Value), "MM/yyyy")
                                             Rec_UpDate.Fields("CD_ITEM").Value = Rec_Pesquisa.Fields("CD_ITEM").Value
                                             Rec_UpDate.Fields("CD_ORIGEM").Value = Rec_Pesquisa.Fields("CD_ORIGEM").Value
@@ -206,15 +208,15 @@ Partial Public Class frm_Custos_Desdobramentos
                                             Rec_UpDate.Fields("DT_EMISSAO").Value = Rec_Pesquisa.Fields("DT_EMISSAO").Value
                                             Rec_UpDate.Fields("DT_VENCIMENTO").Value = Rec_Parcelas.Fields("DT_VENCIMENTO").Value
                                             Rec_UpDate.Fields("NR_PARCELA").Value = Rec_Parcelas.Fields("NR_PARCELA").Value
-                                            ' Each Update writes at once and no transaction is
-                                            ' opened here. If a later row fails, the rows already
-                                            ' written stay, and the count check above then refuses
-                                            ' a second run.
+                                            ' Each Update writes inside the transaction opened
+                                            ' above. If a later row fails, the rows already
+                                            ' written are rolled back, so a second run is possible.
                                             Rec_UpDate.Update()
                                             Rec_Pesquisa.MoveNext()
                                         Loop
                                         Rec_Parcelas.MoveNext()
                                     Loop
+                                    ConexaoBd.CnBanco.CommitTrans()
                                     MsgBox("DESDOBRAMENTO DE CUSTOS DUPLICADOS COM SUCESSO!", vbInformation + vbOKOnly, My.Application.Info.Title)
                                 End If
                             End With
@@ -232,6 +234,11 @@ Partial Public Class frm_Custos_Desdobramentos
             Rec_Parcelas = Nothing
 
         Catch ex As Exception
+            If Rec_UpDate IsNot Nothing AndAlso Rec_UpDate.State = 1 AndAlso Rec_UpDate.EditMode <> 0 Then Rec_UpDate.CancelUpdate()
+            Fechar_Recordset(Rec_UpDate)
+            Fechar_Recordset(Rec_Pesquisa)
+            Fechar_Recordset(Rec_Parcelas)
+            Transacao_Cancelar(Me)
             ' Errors are reported with the method name and not rethrown, so the form stays open
             ' after a failure.
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & GetCurrentMethod.Name, Me.Name, Nothing)
