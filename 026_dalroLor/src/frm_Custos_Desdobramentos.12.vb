@@ -127,7 +127,7 @@ Partial Public Class frm_Custos_Desdobramentos
 
                     sbMsg.Append($"{vbNewLine}Deseja sair mesmo assim?")
                     ' The answer "Yes" means leave despite the divergence.
-                    VerificarValoresDesdobramentosIguaisValoresLancamentosContabeis = MsgBox(sbMsg.ToString, vbQuestion + vbYesNo + vbDefaultButton3, My.Application.Info.Title) = vbYes
+                    VerificarValoresDesdobramentosIguaisValoresLancamentosContabeis = MsgBox(sbMsg.ToString, vbQuestion + vbYesNo + vbDefaultButton2, My.Application.Info.Title) = vbYes
                 Else
                     VerificarValoresDesdobramentosIguaisValoresLancamentosContabeis = True
                 End If
