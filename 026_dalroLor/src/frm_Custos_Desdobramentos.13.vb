@@ -7,17 +7,17 @@ Partial Public Class frm_Custos_Desdobramentos
     ''' </summary>
     Public Sub Desdobrar_Modelo_Rateio()
 
+        Dim rc As New ADODB.Recordset
+        Dim Rst_New As New ADODB.Recordset
+
         Try
 
             Dim Sql As String = String.Empty
-            Dim rc As New ADODB.Recordset
 
             rc.ActiveConnection = ConexaoBd.CnBanco
             ' A client-side cursor (3) is used so RecordCount returns the real row count that the
             ' check below depends on.
             rc.CursorLocation = 3
-
-            Dim Rst_New As New ADODB.Recordset
 
             Rst_New.ActiveConnection = ConexaoBd.CnBanco
             Rst_New.CursorLocation = 3
@@ -196,6 +196,10 @@ Partial Public Class frm_Custos_Desdobramentos
             ' Errors are reported with this method's name and are not rethrown, so the caller
             ' cannot tell whether any rows were saved.
             Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            If Rst_New.State = 1 AndAlso Rst_New.EditMode <> 0 Then Rst_New.CancelUpdate()
+            Fechar_Recordset(Rst_New)
+            Fechar_Recordset(rc)
         End Try
 
     End Sub
