@@ -79,7 +79,7 @@ Partial Public Class frm_Custos_Desdobramentos
 
         Catch ex As Exception
 
-            Call Trata_Erros(String.Format("ex.Message {0}Natureza do Evento: {1}", vbCrLf, MethodInfo.GetCurrentMethod.Name), Me.Name, Nothing)
+            Call Trata_Erros(String.Format("{0} {1}Natureza do Evento: {2}", ex.Message, vbCrLf, MethodInfo.GetCurrentMethod.Name), Me.Name, Nothing)
 
         End Try
 
@@ -109,7 +109,7 @@ Partial Public Class frm_Custos_Desdobramentos
 
         Catch ex As Exception
 
-            Call Trata_Erros(String.Format("ex.Message {0}Natureza do Evento: {1}", vbCrLf, MethodInfo.GetCurrentMethod.Name), Me.Name, Nothing)
+            Call Trata_Erros(String.Format("{0} {1}Natureza do Evento: {2}", ex.Message, vbCrLf, MethodInfo.GetCurrentMethod.Name), Me.Name, Nothing)
 
         End Try
 
@@ -127,7 +127,7 @@ Partial Public Class frm_Custos_Desdobramentos
 
         Catch ex As Exception
 
-            Call Trata_Erros(String.Format("ex.Message {0}Natureza do Evento: {1}", vbCrLf, MethodInfo.GetCurrentMethod.Name), Me.Name, Nothing)
+            Call Trata_Erros(String.Format("{0} {1}Natureza do Evento: {2}", ex.Message, vbCrLf, MethodInfo.GetCurrentMethod.Name), Me.Name, Nothing)
 
         End Try
 
@@ -145,7 +145,7 @@ Partial Public Class frm_Custos_Desdobramentos
 
         Catch ex As Exception
 
-            Call Trata_Erros(String.Format("ex.Message {0}Natureza do Evento: {1}", vbCrLf, MethodInfo.GetCurrentMethod.Name), Me.Name, Nothing)
+            Call Trata_Erros(String.Format("{0} {1}Natureza do Evento: {2}", ex.Message, vbCrLf, MethodInfo.GetCurrentMethod.Name), Me.Name, Nothing)
 
         End Try
 
@@ -196,6 +196,8 @@ Partial Public Class frm_Custos_Desdobramentos
 
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Colaborador, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
 
+                        .Close()
+                        frm_Principal.st_Status.Text = "Pronto."
                         Return True
 
                     Else
@@ -209,6 +211,8 @@ Partial Public Class frm_Custos_Desdobramentos
                             lbl_Colaborador.Text = String.Empty
                             txt_Colaborador.Focus()
 
+                            .Close()
+                            frm_Principal.st_Status.Text = "Pronto."
                             Return False
 
                         End If
