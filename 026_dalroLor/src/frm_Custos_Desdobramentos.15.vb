@@ -40,8 +40,8 @@ Partial Public Class frm_Custos_Desdobramentos
             ' Lets the status text repaint before the file is read.
             Application.DoEvents()
 
-            ' The test is case-sensitive, so a name ending in ".CSV" goes to the Excel branch.
-            If Ds_Arquivo.Contains(".csv") Then
+            ' The test ignores case, so a name ending in ".CSV" is also read as text.
+            If Ds_Arquivo.IndexOf(".csv", StringComparison.OrdinalIgnoreCase) >= 0 Then
                 'IMPORTAÇÃO ANTIGA
                 Loading_Inicia(False)
 
@@ -85,6 +85,14 @@ Partial Public Class frm_Custos_Desdobramentos
                     Dim Colunas() As String = Split(vbLine.ToString, ";")
                     If Not IsNumeric(Colunas(1).ToString) OrElse CDbl(Colunas(1).ToString) = 0 Then
                         MsgBox("O Centro de Custo precisa ser informado em todos os registros!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                        Return False
+                    End If
+                    If Not retornarValorConsulta(Of Boolean)(String.Format("SELECT 1 FROM DBO.SEL_CUSTOS_CENTRO_CUSTOS WHERE CD_CENTRO_CUSTO = {0} And CD_EMPRESA = {1} And X_ATIVO = 1 And X_TIPO_CONTA = 'A' ", Colunas(1).ToString, Codigo_Empresa), False, False) Then
+                        MsgBox(String.Format("Não foi possível localizar o centro de custo: {0} verifique o cadastro!", Colunas(1).ToString), MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                        Return False
+                    End If
+                    txt_Conta_Gerencial.Text = If(String.IsNullOrWhiteSpace(Trim(Colunas(0))), String.Empty, Colunas(0))
+                    If Not ValidarContaGerencial() Then
                         Return False
                     End If
 
@@ -258,7 +266,13 @@ Partial Public Class frm_Custos_Desdobramentos
                 cmd.CommandText = "Select * From [Desdobramento$] Where CONTA_GERENCIAL IS NOT NULL OR CENTRO_CUSTO IS NOT NULL OR DT_LANCAMENTO IS NOT NULL "
                 cmd.Connection = conexao
                 da.SelectCommand = cmd
-                da.Fill(ds, 0)
+                Try
+                    da.Fill(ds, 0)
+                Finally
+                    cmd.Dispose()
+                    da.Dispose()
+                    conexao.Dispose()
+                End Try
                 bsImport.DataSource = ds
 
                 st_Status.Text = "Aguarde... Pesquisando Gerando Dados."
@@ -273,6 +287,10 @@ Partial Public Class frm_Custos_Desdobramentos
 
                         If Not IsNumeric(.Item("CENTRO_CUSTO").ToString) OrElse CDbl(.Item("CENTRO_CUSTO").ToString) = 0 Then
                             MsgBox("O Centro de Custo precisa ser informado em todos os registros!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                            Return False
+                        End If
+                        If Not retornarValorConsulta(Of Boolean)(String.Format("SELECT 1 FROM DBO.SEL_CUSTOS_CENTRO_CUSTOS WHERE CD_CENTRO_CUSTO = {0} And CD_EMPRESA = {1} And X_ATIVO = 1 And X_TIPO_CONTA = 'A' ", .Item("CENTRO_CUSTO").ToString, Codigo_Empresa), False, False) Then
+                            MsgBox(String.Format("Não foi possível localizar o centro de custo: {0} verifique o cadastro!", .Item("CENTRO_CUSTO").ToString), MsgBoxStyle.Exclamation, My.Application.Info.Title)
                             Return False
                         End If
 
