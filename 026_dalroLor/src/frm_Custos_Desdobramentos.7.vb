@@ -192,6 +192,8 @@ Partial Public Class frm_Custos_Desdobramentos
                 If Variaveis.frm_Chamou.ToUpper = "frm_Notas_Faturamento_Servicos".ToUpper() Then
                     codigoItemNotaFiscal = My.Forms.frm_Notas_Faturamento_Servicos?.ed_Item?.Text
                 End If
+            Case Mivorio.Empresarial.Negocios.Contabilidade.Enum.OrigemCustosDesdobramentosEnum.NotaFiscalRapida
+                codigoItemNotaFiscal = My.Forms.frm_Notas_Faturamento_Simplificado?.ed_Item?.Text
             Case Mivorio.Empresarial.Negocios.Contabilidade.Enum.OrigemCustosDesdobramentosEnum.OutrasNotasEntrada
                 codigoItemNotaFiscal = frm_Outras_Notas_Itens.ed_Item.Text
             ' These origins have no item of their own, so the result stays 0.
@@ -226,9 +228,9 @@ Partial Public Class frm_Custos_Desdobramentos
     ''' </summary>
     Private Sub Atualiza_Item()
 
-        Try
+        Dim CustosDesdobrados As New ADODB.Recordset
 
-            Dim CustosDesdobrados As New ADODB.Recordset
+        Try
 
             Dim str_Sql As New Text.StringBuilder
 
@@ -289,6 +291,10 @@ Partial Public Class frm_Custos_Desdobramentos
             ' Errors are reported, not rethrown. Each UPDATE has already run on its own, so a
             ' failure partway leaves the earlier rows renumbered.
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza Do Evento " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+
+        Finally
+
+            Fechar_Recordset(CustosDesdobrados)
 
         End Try
 
