@@ -28,9 +28,10 @@ Partial Public Class frm_Custos_Desdobramentos
     ''' </summary>
     Private Sub Pesquisa()
 
+        Dim Rst As New ADODB.Recordset
+
         Try
 
-            Dim Rst As New ADODB.Recordset
             Dim StSql As String = ""
 
             ' Regimes 1, 2 and 3 each have their own table of tags. Any other value builds no
@@ -571,6 +572,8 @@ Partial Public Class frm_Custos_Desdobramentos
                                             End If
 
                                             If Not IsNumeric(x_Vlr_Juros) Then x_Vlr_Juros = 0
+                                            If Not IsNumeric(x_Vlr_Multa) Then x_Vlr_Multa = 0
+                                            If Not IsNumeric(x_Vlr_Desconto) Then x_Vlr_Desconto = 0
                                             ' Example with the discount flag on: 1000 paid + 20
                                             ' interest + 10 penalty - 5 discount = 1025. With the
                                             ' flag off, the same settlement gives 1030.
@@ -1119,6 +1122,7 @@ Partial Public Class frm_Custos_Desdobramentos
 
             ' Any failure, such as a null DT_EMISSAO or a non-numeric value in a conversion, ends
             ' here. Fields assigned before the failure stay on screen.
+            Fechar_Recordset(Rst)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
 
             Exit Sub
