@@ -16,7 +16,7 @@ Partial Public Class frm_Custos_Orcados
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
                 Dim Comando As String = String.Format("SELECT * " &
                                                       "FROM DBO.SEL_PESQUISA_PERMISSOES_USUARIOS " &
-                                                      "WHERE (DS_NOMEFORM = ' {0} ') AND (CD_CODUSUARIO = {1} )", Me.Name, Codigo_Usuario)
+                                                      "WHERE (DS_NOMEFORM = '{0}') AND (CD_CODUSUARIO = {1} )", Me.Name, Codigo_Usuario)
 
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TbPermissoes, Comando)
                 Comando = String.Empty
