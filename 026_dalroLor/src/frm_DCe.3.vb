@@ -359,7 +359,7 @@ Partial Public Class frm_DCe
                 End If
             Else
                 lblSerie.Text = ""
-                Call Provider_Erro(frm_Principal.ErrorProvider, lblSerie, "Código da Série da NF é Obrigatório.", ErrorIconAlignment.MiddleLeft)
+                Call Provider_Erro(frm_Principal.ErrorProvider, txtSerieDCe, "Código da Série da NF é Obrigatório.", ErrorIconAlignment.MiddleLeft)
             End If
 
         Catch Ex As Exception
