@@ -14,7 +14,7 @@ Public Class frm_Download_Atualizacao
             Dim str_Connect_BD As String = ("Provider=SQLOLEDB.1;Password = " & _
                                     Senha_DB & ";Persist Security Info = True; User ID = " & _
                                     User_DB & " ;Initial Catalog = ArquivosBD; Data Source = " & _
-                                    CnBanco.ConnectionString)
+                                    Endereco_Conexao)
 
             ' Closes any previous connection before replacing the object, so a second call does
             ' not leave the old one open.
@@ -62,6 +62,7 @@ Public Class frm_Download_Atualizacao
                     Ds_Versao_Atual_Database = .Fields("DS_VERSAO").Value
                 End If
             End With
+            Call Fechar_Recordset(Rst)
 
         Catch ex As Exception
             Trata_Erros(ex.Message & vbCrLf & _
@@ -73,11 +74,11 @@ Public Class frm_Download_Atualizacao
     ''' version. Any error goes to Trata_Erros, so rows after the failing one are not written.
     ''' </summary>
     Public Sub Download_Arquivos_BD()
+        Dim Rst As New ADODB.Recordset
         Try
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Arquivos BD."
             Application.DoEvents()
 
-            Dim Rst As New ADODB.Recordset
             Dim str_SQL As String = ""
 
             With Rst
@@ -126,7 +127,14 @@ Public Class frm_Download_Atualizacao
         Catch ex As Exception
             Trata_Erros(ex.Message & vbCrLf & _
                         "Natureza do Evento: " & Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
+        Finally
+            Call Fechar_Recordset(Rst)
         End Try
+    End Sub
+    Private Sub frm_Download_Atualizacao_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
+        If CnBanco_Arquivos_BD.State = ADODB.ObjectStateEnum.adStateOpen Then
+            CnBanco_Arquivos_BD.Close()
+        End If
     End Sub
     ''' <summary>
     ''' Builds the path under the program folder and returns Nothing when the name resolves outside
