@@ -213,7 +213,7 @@ Partial Public Class frm_Email
                         Application.DoEvents()
 
                         ' Counts the grid rows whose X_TRANSMITIR cell converts to True.
-                        Qtde_Cliente_NF = frm_Outras_Notas_Dinamico.dgv_Nota.Rows.OfType(Of DataGridViewRow)().Count(Function(xyz) CBool(xyz.Cells("X_TRANSMITIR").Value))
+                        Qtde_Cliente_NF = frm_Outras_Notas_Dinamico.dgv_Nota.Rows.OfType(Of DataGridViewRow)().Count(Function(xyz) Not IsDBNull(xyz.Cells("X_TRANSMITIR").Value) AndAlso CBool(xyz.Cells("X_TRANSMITIR").Value))
 
                         If Qtde_Cliente_NF > 0 Then
                             MsgBox("ATENÇÃO..." & vbNewLine & "Campo Destinatário foi Desabilitado para Envio Multiplo de Email! ", _
