@@ -127,7 +127,7 @@ Partial Public Class frm_Email
 
         Dim query As String = $"SELECT CD_CARTEIRA FROM TBL_NOTAS_EMITIDAS WHERE CD_NOTA IN ({String.Join(",", listaLancamentos)})"
 
-        Return _repositorioBase.BuscarPorQuery(Of List(Of Integer))(query)
+        Return _repositorioBase.BuscarTodosPorQuery(Of Integer)(query)
 
     End Function
 
