@@ -17,9 +17,10 @@ Partial Public Class frm_Email
     ''' configuration, then the invoice template and placeholders, and finally the recipient.
     ''' </summary>
     Private Sub Get_Email_Usuario()
+        Dim rs1 As New Recordset
+        Dim rs2 As New Recordset
+        Dim rs3 As Recordset = Nothing
         Try
-            Dim rs1 As New Recordset
-            Dim rs2 As New Recordset
             Dim Sql As String
             Dim ds_Cabecalho_Email As String
             Dim ds_Rodape_Email As String
@@ -219,6 +220,8 @@ Partial Public Class frm_Email
                                     End If
 
                                 End If
+
+                                Fechar_Recordset(rs2)
                             End With
                         Case Else
                     End Select
@@ -263,7 +266,7 @@ Partial Public Class frm_Email
 
                             ' Third recordset, used only to read the document data that fills the
                             ' placeholders.
-                            Dim rs3 As New Recordset
+                            rs3 = New Recordset
 
                             st_Status.Text = "Aguarde... Verificando Dados NFS-e"
                             Application.DoEvents()
@@ -783,6 +786,10 @@ Partial Public Class frm_Email
 
         Catch ex As Exception
             ' Errors go to Trata_Erros with the method name attached.
+            st_Status.Text = ""
+            Fechar_Recordset(rs1)
+            Fechar_Recordset(rs2)
+            Fechar_Recordset(rs3)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento:  " & MethodBase.GetCurrentMethod().Name, Me.Name, Me)
         End Try
     End Sub
