@@ -139,6 +139,7 @@ Partial Public Class frm_Email
                     Reader = New StreamReader(_assembly.GetManifestResourceStream("dalroLor.email_NFSe.htm"), System.Text.Encoding.UTF7)
 
                     Texto_Email = Reader.ReadToEnd
+                    Reader.Close()
 
                     ' Every branch strips "MIVORIO EMPRESARIAL". The fantasy name replaces the
                     ' caption-derived one only when the flag is on and Nome_Empresa_Fantasia is
@@ -623,6 +624,7 @@ Partial Public Class frm_Email
                     Reader = New StreamReader(_assembly.GetManifestResourceStream("dalroLor.email_NFSe.htm"), System.Text.Encoding.UTF7)
 
                     Texto_Email = Reader.ReadToEnd
+                    Reader.Close()
 
                     If X_Enviar_Nome_Fantasia_Email_Nota_Fiscal Then
                         If Not IsDBNull(Nome_Empresa_Fantasia) Then
