@@ -115,7 +115,7 @@ Partial Public Class frm_Email
 
                     LimparTmpEmail()
 
-                    ' The attachment list is cleared once here, before the loop, not once per
+                    ' The attachment list is cleared here, before the loop, and again for each
                     ' note.
                     lst_Anexos.Items.Clear()
 
@@ -126,6 +126,8 @@ Partial Public Class frm_Email
 
                                 Codigo_Lancamento = CStr(frm_Impressao_Coletiva_Notas_Fiscais.dgv_Nota.Rows(i).Cells("CD_LANCAMENTO").Value)
 
+
+                                lst_Anexos.Items.Clear()
 
                                 ' NR_DOCUMENTO is declared outside the loop, so a null cell leaves
                                 ' the previous note's number in it.
@@ -169,7 +171,7 @@ Partial Public Class frm_Email
 
                                 ' Subject and message are set before the e-mail data is loaded and
                                 ' the boleto is attached.
-                                ValidarAssuntoMensagem(frm_Impressao_Coletiva_Notas_Fiscais.dgv_Nota.Rows(i).Cells("NR_DOCUMENTO").Value)
+                                ValidarAssuntoMensagem(Convert.ToString(frm_Impressao_Coletiva_Notas_Fiscais.dgv_Nota.Rows(i).Cells("NR_DOCUMENTO").Value))
 
                                 Carrega_Dados_Multiplos_Email("", 0, 0, "", i)
 
@@ -220,6 +222,8 @@ Partial Public Class frm_Email
                                 Codigo_Lancamento = CStr(frm_Notas_Faturamento_Dinamico.dgv_Nota.Rows(i).Cells("CD_LANCAMENTO").Value)
 
 
+                                lst_Anexos.Items.Clear()
+
                                 If Not IsDBNull(frm_Notas_Faturamento_Dinamico.dgv_Nota.Rows(i).Cells("NR_DOCUMENTO").Value) Then
                                     NR_DOCUMENTO = frm_Notas_Faturamento_Dinamico.dgv_Nota.Rows(i).Cells("NR_DOCUMENTO").Value
                                 End If
@@ -244,7 +248,7 @@ Partial Public Class frm_Email
 
                                 End If
 
-                                ValidarAssuntoMensagem(frm_Notas_Faturamento_Dinamico.dgv_Nota.Rows(i).Cells("NR_DOCUMENTO").Value)
+                                ValidarAssuntoMensagem(Convert.ToString(frm_Notas_Faturamento_Dinamico.dgv_Nota.Rows(i).Cells("NR_DOCUMENTO").Value))
 
                                 Carrega_Dados_Multiplos_Email("", 0, 0, "", i)
 
@@ -521,9 +525,10 @@ Partial Public Class frm_Email
         End If
 
         ' The footer is appended to whatever is in txt_Mensagem, so this must run after the header
-        ' step. Without a header, it adds to the text already there.
+        ' step. Without a header, it adds to the text already there, once.
         If configEmail IsNot Nothing AndAlso
-            Not String.IsNullOrEmpty(configEmail.DescricaoRodapeEmail) Then
+            Not String.IsNullOrEmpty(configEmail.DescricaoRodapeEmail) AndAlso
+            Not txt_Mensagem.Text.EndsWith(configEmail.DescricaoRodapeEmail) Then
 
             txt_Mensagem.Text = String.Format("{0} {1}", txt_Mensagem.Text, configEmail.DescricaoRodapeEmail)
         End If
