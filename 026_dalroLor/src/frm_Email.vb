@@ -13,6 +13,8 @@ Partial Public Class frm_Email
 
     Private Function Get_Configuracao_Email() As Boolean
 
+        Dim _Recordset As New ADODB.Recordset
+
         Try
 
             st_Status.Text = "Aguarde... Buscando Configuração SMTP."
@@ -21,7 +23,6 @@ Partial Public Class frm_Email
 
             Loading_Inicia(False)
 
-            Dim _Recordset As New ADODB.Recordset
             Dim _Sql As String
             With _Recordset
                 .ActiveConnection = ConexaoBd.CnBanco
@@ -75,6 +76,7 @@ Partial Public Class frm_Email
             End If
 
         Catch ex As Exception
+            Fechar_Recordset(_Recordset)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
 
