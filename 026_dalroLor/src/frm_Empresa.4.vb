@@ -51,6 +51,7 @@ Partial Public Class frm_Empresa
                     ' shared close below.
                     .Close()
                     TbDuplica = Nothing
+                    frm_Principal.st_Status.Text = "Pronto."
                     Exit Sub
                 End If
 
