@@ -224,6 +224,7 @@ Partial Public Class frm_Empresa
                         .Close()
                     End With
                     rsRegistro = Nothing
+                    frm_Principal.st_Status.Text = "Pronto."
                 Else
                     ' Empty or non-numeric text clears the description and the error, which is how
                     ' the account is left blank.
@@ -265,6 +266,7 @@ Partial Public Class frm_Empresa
                         .Close()
                     End With
                     rsRegistro = Nothing
+                    frm_Principal.st_Status.Text = "Pronto."
                 Else
                     lbl_Conta_CTB_Adto_Fornecedor.Text = ""
                     Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_CTB_Adto_Fornecedor, "", ErrorIconAlignment.MiddleLeft)
@@ -373,6 +375,7 @@ Partial Public Class frm_Empresa
                         .Close()
                     End With
                     rsRegistro = Nothing
+                    frm_Principal.st_Status.Text = "Pronto."
                 Else
                     lbl_Conta_Corrente_Tarifa_TEF.Text = ""
                     Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Corrente_Tarifa_TEF, "", ErrorIconAlignment.MiddleLeft)
