@@ -19,7 +19,7 @@ Partial Public Class frm_Empresa
             ' below.
             rsContaGerencial.CursorLocation = CursorLocationEnum.adUseClientBatch
 
-            Dim strSqlConta As String = $"SELECT DS_CONTA_GERENCIAL, CD_CENTRO_CUSTO, DS_CENTRO_CUSTO, CD_CONTA_CTB, X_TIPO_CONTA FROM DBO.SEL_CONTABIL_PLANO_CONTAS_GERENCIAL WHERE CD_CONTA_GERENCIAL = {txt_ContaGerencial.Text} AND CD_EMPRESA = {Variaveis.Codigo_Empresa} AND X_ATIVO = 1"
+            Dim strSqlConta As String = $"SELECT DS_CONTA_GERENCIAL, CD_CENTRO_CUSTO, DS_CENTRO_CUSTO, CD_CONTA_CTB, X_TIPO_CONTA FROM DBO.SEL_CONTABIL_PLANO_CONTAS_GERENCIAL WHERE CD_CONTA_GERENCIAL = {CDbl(txt_ContaGerencial.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture)} AND CD_EMPRESA = {Variaveis.Codigo_Empresa} AND X_ATIVO = 1"
 
             Procedures.Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rsContaGerencial, strSqlConta)
 
@@ -98,6 +98,8 @@ Partial Public Class frm_Empresa
         frmSub.ShowDialog()
 
         ' The dialog is modal, so the selection is read only after it closes.
-        Return frmSub.codigoSelecionados
+        Dim strSelecionados As String = frmSub.codigoSelecionados
+        frmSub.Dispose()
+        Return strSelecionados
     End Function
 End Class
