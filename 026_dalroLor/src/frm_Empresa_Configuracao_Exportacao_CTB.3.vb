@@ -146,6 +146,7 @@ Partial Public Class frm_Empresa_Configuracao_Exportacao_CTB
                 Call Controla_Botoes(TaskBotao.Pesquisar)
             End With
 
+            Call Loading_Fim(False)
             frm_Principal.st_Status.Text = "Pronto."
 
         Catch ex As Exception
