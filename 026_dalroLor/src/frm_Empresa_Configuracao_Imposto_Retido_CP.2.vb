@@ -173,7 +173,7 @@ Partial Public Class frm_Empresa_Configuracao_Imposto_Retido_CP
             Application.DoEvents()
 
             Procedures.Centra_Pesquisa_Sem_Maximizar(frm_Configuracoes_Impressao)
-            Ds_Formula_Relatorio = "{SEL_COMPRAS_SOLICITACAO.CD_EMPRESA} = " & ed_Empresa.Text
+            Ds_Formula_Relatorio = "{SEL_EMPRESAS_CONFIGURACAO_IMPOSTOS_RETIDOS_GERAR_CP.CD_EMPRESA} = " & ed_Empresa.Text
 
             Call Centra_Relatorio("rel_Empresas_Configuracao_Impostos_Retidos_CP.lay", "DADOS DA CONFIGURAÇÃO IMPOSTO RETIDO.", "Relatório de Configuração Imposto Retido", Nothing, "", 0)
 
