@@ -109,6 +109,7 @@ Public Class frm_Empresa_Selecao
                     frm_Principal.st_Versao_NFE.Text = "Versão NF-e: 1.00"
                 End If
                 '
+                .Close()
             End With
 
             frm_Principal.st_Status.Text = "Pronto."
@@ -1556,7 +1557,7 @@ Public Class frm_Empresa_Selecao
                                         "</filial>")
                 xFile.WriteLine("<dtinicial>" & Me.txt_DtInicial.Text & "</dtinicial>")
                 xFile.WriteLine("<dtfinal>" & Me.txt_DtFinal.Text & "</dtfinal>")
-                xFile.WriteLine("<usuario> " & DescricaoLoginConectar & " </usuario>")
+                xFile.WriteLine("<usuario> " & System.Security.SecurityElement.Escape(DescricaoLoginConectar) & " </usuario>")
                 xFile.WriteLine("</config_padrao>")
                 xFile.WriteLine("</config>")
                 xFile.Close()
