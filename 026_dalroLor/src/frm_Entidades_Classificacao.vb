@@ -308,7 +308,7 @@ Public Class frm_Entidades_Classificacao
                 If Not btn_Novo.Enabled Then
                     Exit Sub
                 ElseIf Not btn_Editar.Enabled Then
-                    If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = vbYes Then Call Gravar(0)
+                    If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = vbYes Then Call Gravar(0) : If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) Then Exit Sub
                 End If
             End If
             ' Closing here makes Gravar reopen TblTipos on the table for AddNew.
