@@ -338,6 +338,9 @@ Public Class frm_Entidades_Conta_Contabil
                 ' entity code into 0.
                 Call Deleta_Dados("TBL_ENTIDADES_CONTA_CONTABEIS", "(CD_ENTIDADE = " & Val(ed_Entidade.Text) & ") AND (CD_ID = " & lbl_ID.Text & ")")
 
+                Linha_Atual = 0
+                Call Carrega_Grid_Itens()
+
             Else
 
                 If MsgBox("Cancelar Cadastro?", vbYesNo + vbQuestion + vbDefaultButton2, My.Application.Info.Title) = vbNo Then Exit Sub
@@ -582,6 +585,8 @@ Public Class frm_Entidades_Conta_Contabil
                     If MsgBox("Salvar Registro?", vbYesNo + vbQuestion, My.Application.Info.Title) = vbYes Then
 
                         Call Gravar(0)
+
+                        If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) Then Exit Sub
 
                     End If
 
