@@ -477,6 +477,8 @@ Partial Public Class frm_Entidades_Cota_Capital
     ''' skipping the remaining steps.
     ''' </summary>
     Private Function Gera_Contas_AReceber()
+        Dim TbTitulos As Recordset = Nothing
+
         Try
             Dim codigoLancamentoCR As Long = 0
 
@@ -485,7 +487,7 @@ Partial Public Class frm_Entidades_Cota_Capital
 
             Busca_DataHora_Servidor(1)
 
-            Dim TbTitulos As New Recordset
+            TbTitulos = New Recordset
 
             Dim SQL As String = String.Empty
 
@@ -560,6 +562,7 @@ Partial Public Class frm_Entidades_Cota_Capital
             ' Update must finish before the lookup below, which reads the saved row back from the
             ' database.
             TbTitulos.Update()
+            TbTitulos.Close()
             TbTitulos = Nothing
 
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Código Gerado pelo Cabeçalho."
@@ -615,6 +618,9 @@ Partial Public Class frm_Entidades_Cota_Capital
                         Name,
                         Nothing)
 
+        Finally
+            If TbTitulos IsNot Nothing AndAlso TbTitulos.State = 1 AndAlso Not TbTitulos.BOF AndAlso Not TbTitulos.EOF Then TbTitulos.CancelUpdate()
+            Fechar_Recordset(TbTitulos)
         End Try
     End Function
 
