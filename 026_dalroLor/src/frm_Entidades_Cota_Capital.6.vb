@@ -5,6 +5,8 @@ Imports jalneMex
 Partial Public Class frm_Entidades_Cota_Capital
     Inherits System.Windows.Forms.Form
 
+    Private Parcelas_APagar_Geradas As Boolean
+
     ''' <summary>
     ''' Saves the payable title for the share subscription, then writes its instalments and, when
     ''' enabled, its ledger entries. A non-numeric lbl_ID means a new title. A numeric one updates
@@ -72,6 +74,7 @@ Partial Public Class frm_Entidades_Cota_Capital
 
                 'Atualizar Informações na Tabela
                 .Update()
+                .Close()
 
             End With
 
@@ -106,7 +109,7 @@ Partial Public Class frm_Entidades_Cota_Capital
             ' X_Contabilizar is True.
             Call GerarContabilizacao(cd_lancamento, Contabilizacao.OrigemContabilizacao.ContasPagar)
 
-            MsgBox("Parcelas Geradas com Sucesso.", MsgBoxStyle.OkOnly, My.Application.Info.Title)
+            If Parcelas_APagar_Geradas Then MsgBox("Parcelas Geradas com Sucesso.", MsgBoxStyle.OkOnly, My.Application.Info.Title)
             frm_Principal.st_Status.Text = "Pronto."
 
         Catch ex As Exception
@@ -262,6 +265,7 @@ Partial Public Class frm_Entidades_Cota_Capital
     ''' entity code or the payment form is not numeric.
     ''' </summary>
     Private Sub Documento_Gera_Parcelas_APagar(ByVal Cod_Lancamento As Integer, ByVal Nr_Parcelas As String)
+        Parcelas_APagar_Geradas = False
         Try
             Dim var_dias As Integer
             Dim Data_Vencimento As Date
@@ -384,6 +388,7 @@ Partial Public Class frm_Entidades_Cota_Capital
                         ")")
                         var_dias = var_dias + 30
                     Next
+                    Parcelas_APagar_Geradas = True
                 End If
             Else
                 MsgBox("Documento sem Valor Financeiro.", MsgBoxStyle.Critical, My.Application.Info.Title)
@@ -465,8 +470,10 @@ Partial Public Class frm_Entidades_Cota_Capital
                     ' checking for rows.
                     If .Fields("TOTAL").Value > 0 Then
                         Get_Baixa_Titulos_APagar_AReceber = True
+                        .Close()
                         Exit Function
                     End If
+                    .Close()
                 End With
 
                 Return False
