@@ -83,6 +83,8 @@ Partial Public Class frm_Entidades_Cota_Capital
 
             Loading_Fim(False)
 
+            Return True
+
         Catch ex As Exception
             Trata_Erros(ex.Message + vbCrLf + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
