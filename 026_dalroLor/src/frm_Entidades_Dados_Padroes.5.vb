@@ -12,6 +12,7 @@ Partial Public Class frm_Entidades_Dados_Padroes
     ''' </summary>
     Private Sub txt_Forma_Pagamento_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Forma_Pagamento.Validating
 
+        Dim Rst As ADODB.Recordset = Nothing
         Try
 
             ' When the text equals Variaveis.txt_DescCampo, validation ends here with no lookup.
@@ -27,7 +28,7 @@ Partial Public Class frm_Entidades_Dados_Padroes
                 ' DoEvents lets the status text repaint before the query blocks the UI thread.
                 Application.DoEvents()
 
-                Dim Rst As New ADODB.Recordset
+                Rst = New ADODB.Recordset
 
                 With Rst
                     .ActiveConnection = CnBanco
@@ -75,6 +76,7 @@ Partial Public Class frm_Entidades_Dados_Padroes
             End If
 
         Catch Ex As Exception
+            Fechar_Recordset(Rst)
             ' Errors are reported through Trata_Erros with this handler's name, and validation is
             ' not cancelled.
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
@@ -138,6 +140,7 @@ Partial Public Class frm_Entidades_Dados_Padroes
     ''' </summary>
     Private Sub txt_Transportador_Validating(sender As Object, e As CancelEventArgs) Handles txt_Transportador.Validating
 
+        Dim Rst As ADODB.Recordset = Nothing
         Try
 
             If txt_Transportador.Text = Variaveis.txt_DescCampo Then Exit Sub
@@ -147,7 +150,7 @@ Partial Public Class frm_Entidades_Dados_Padroes
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Transportador."
                 Application.DoEvents()
 
-                Dim Rst As New ADODB.Recordset
+                Rst = New ADODB.Recordset
 
                 With Rst
                     .ActiveConnection = CnBanco
@@ -190,6 +193,7 @@ Partial Public Class frm_Entidades_Dados_Padroes
             End If
 
         Catch Ex As Exception
+            Fechar_Recordset(Rst)
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
 
@@ -243,6 +247,7 @@ Partial Public Class frm_Entidades_Dados_Padroes
     ''' </summary>
     Private Sub txt_Tabela_Preco_Validating(sender As Object, e As CancelEventArgs) Handles txt_Tabela_Preco.Validating
 
+        Dim Rst As ADODB.Recordset = Nothing
         Try
 
             If txt_Tabela_Preco.Text = Variaveis.txt_DescCampo Then Exit Sub
@@ -252,7 +257,7 @@ Partial Public Class frm_Entidades_Dados_Padroes
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela de Preço."
                 Application.DoEvents()
 
-                Dim Rst As New ADODB.Recordset
+                Rst = New ADODB.Recordset
 
                 With Rst
                     .ActiveConnection = CnBanco
@@ -292,6 +297,7 @@ Partial Public Class frm_Entidades_Dados_Padroes
             End If
 
         Catch Ex As Exception
+            Fechar_Recordset(Rst)
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
 
@@ -348,6 +354,7 @@ Partial Public Class frm_Entidades_Dados_Padroes
     ''' </summary>
     Private Sub txt_Frete_Validating(sender As Object, e As CancelEventArgs) Handles txt_Frete.Validating
 
+        Dim Rst As ADODB.Recordset = Nothing
         Try
 
             If txt_Frete.Text = Variaveis.txt_DescCampo Then Exit Sub
@@ -357,7 +364,7 @@ Partial Public Class frm_Entidades_Dados_Padroes
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Frete."
                 Application.DoEvents()
 
-                Dim Rst As New ADODB.Recordset
+                Rst = New ADODB.Recordset
 
                 With Rst
                     .ActiveConnection = CnBanco
@@ -394,6 +401,7 @@ Partial Public Class frm_Entidades_Dados_Padroes
             End If
 
         Catch Ex As Exception
+            Fechar_Recordset(Rst)
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
 
@@ -448,6 +456,7 @@ Partial Public Class frm_Entidades_Dados_Padroes
     ''' </summary>
     Private Sub txt_Moeda_Validating(sender As Object, e As CancelEventArgs) Handles txt_Moeda.Validating
 
+        Dim Rst As ADODB.Recordset = Nothing
         Try
 
             If txt_Moeda.Text = Variaveis.txt_DescCampo Then Exit Sub
@@ -457,7 +466,7 @@ Partial Public Class frm_Entidades_Dados_Padroes
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Moeda."
                 Application.DoEvents()
 
-                Dim Rst As New ADODB.Recordset
+                Rst = New ADODB.Recordset
 
                 With Rst
                     .ActiveConnection = CnBanco
@@ -494,6 +503,7 @@ Partial Public Class frm_Entidades_Dados_Padroes
             End If
 
         Catch Ex As Exception
+            Fechar_Recordset(Rst)
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
 
@@ -549,6 +559,7 @@ Partial Public Class frm_Entidades_Dados_Padroes
     ''' </summary>
     Private Sub txt_Empresa_Validating(sender As Object, e As CancelEventArgs) Handles txt_Empresa.Validating
 
+        Dim Rst As ADODB.Recordset = Nothing
         Try
 
             If txt_Empresa.Text = "" Then
@@ -564,7 +575,7 @@ Partial Public Class frm_Entidades_Dados_Padroes
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Empresa."
                 Application.DoEvents()
 
-                Dim Rst As New ADODB.Recordset
+                Rst = New ADODB.Recordset
 
                 With Rst
                     .ActiveConnection = CnBanco
@@ -603,6 +614,7 @@ Partial Public Class frm_Entidades_Dados_Padroes
             End If
 
         Catch Ex As Exception
+            Fechar_Recordset(Rst)
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
 
