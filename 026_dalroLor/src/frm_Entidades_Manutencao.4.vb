@@ -625,6 +625,7 @@ Partial Public Class frm_Entidades_Manutencao
     Private Sub txt_Entidade_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Entidade.Validating
         '**************************************************************************************
 
+        Dim Rset As Recordset = Nothing
         Try
 
             ' When the box holds txt_DescCampo, no lookup is made and the description is left as
@@ -640,7 +641,7 @@ Partial Public Class frm_Entidades_Manutencao
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Produto."
                 Application.DoEvents()
 
-                Dim Rset As New Recordset
+                Rset = New Recordset
                 Dim Tabela As String
 
                 With Rset
@@ -685,6 +686,7 @@ Partial Public Class frm_Entidades_Manutencao
             End If
 
         Catch Ex As Exception
+            Call Fechar_Recordset(Rset)
             Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 
         End Try
