@@ -698,6 +698,8 @@ Public Class frm_Entidades_Receita_Otica
 
             End With
 
+            Loading_Fim(False)
+
             ' txt_DescCampo is compared in txt_Entidade_Validating. Storing the text here lets
             ' that handler skip the lookup when the value has not changed since the load.
             If Me.ActiveControl IsNot Nothing Then
@@ -977,6 +979,7 @@ Public Class frm_Entidades_Receita_Otica
             ' The unsaved-record prompt applies only to users with alter rights whose screen is in
             ' entry or edit mode.
             If TbPermissoes.Fields("X_Alterar").Value = True Then
+                frm_Principal.ErrorProvider.Clear()
                 If btn_Editar.Enabled = False Then
                     Select Case MsgBox(Me.Text & " não salvo." & Chr(13) & "Salvar Registro?", MsgBoxStyle.DefaultButton3 + MsgBoxStyle.Question + MsgBoxStyle.YesNoCancel, My.Application.Info.Title)
                         Case MsgBoxResult.Yes
@@ -994,7 +997,6 @@ Public Class frm_Entidades_Receita_Otica
                     End Select
                 End If
 
-                frm_Principal.ErrorProvider.Clear()
                 e.Cancel = Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider)
             End If
         Catch ex As Exception
