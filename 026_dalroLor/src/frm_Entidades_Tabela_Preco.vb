@@ -930,6 +930,10 @@ Public Class frm_Entidades_Tabela_Preco
                 Exit Sub
             End If
 
+            If TbPermissoes.Fields("X_EXCLUIR").Value = False Then
+                Exit Sub
+            End If
+
             If MsgBox("Confirma Exclusão de Todas as Tabela de Preço Autorizadas?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = MsgBoxResult.No Then
                 Exit Sub
             End If
