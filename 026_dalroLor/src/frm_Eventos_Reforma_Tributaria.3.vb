@@ -461,9 +461,10 @@ Partial Public Class frm_Eventos_Reforma_Tributaria
 
                     mSQL = ""
 
-                    ' When no row matches, lblStatus keeps its previous text and only the error
-                    ' icon is shown.
+                    ' When no row matches, lblStatus is cleared and the error icon is shown.
                     If .RecordCount = 0 Then
+
+                        lblStatus.Text = ""
 
                         Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, txtStatus, "Nenhum Status com este Código", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
 
