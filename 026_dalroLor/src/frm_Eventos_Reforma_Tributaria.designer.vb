@@ -1041,7 +1041,7 @@ Partial Class frm_Eventos_Reforma_Tributaria
         'VL_PRODUTO
         '
         Me.VL_PRODUTO.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.None
-        Me.VL_PRODUTO.DataPropertyName = "VL_UNITARIO"
+        Me.VL_PRODUTO.DataPropertyName = "VL_TOTAL"
         DataGridViewCellStyle14.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleRight
         Me.VL_PRODUTO.DefaultCellStyle = DataGridViewCellStyle14
         Me.VL_PRODUTO.HeaderText = "Vl. Produto"
