@@ -31,15 +31,16 @@ Partial Public Class frm_Filial
                     .CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
                     Dim str_SQL As String
-                    ' This check has no X_ATIVO condition, so inactive accounts are accepted for
-                    ' the fine payment account. The other account fields on this form add X_ATIVO
-                    ' = 1. For example, typing 1234 looks up CD_CONTA = 1234 within the current
+                    ' As the account search does, this check adds X_ATIVO = 1, so only active
+                    ' accounts are accepted for the fine payment account. For example,
+                    ' typing 1234 looks up CD_CONTA = 1234 within the current
                     ' Codigo_Empresa, limited to X_TIPO = 0.
                     str_SQL = "SELECT DS_CONTA " &
                               "FROM DBO.TBL_CONTABIL_PLANO_CONTAS " &
                               "WHERE CD_CONTA = " & txt_Conta_CTB_Multa_Pag.Text & " " &
                                 "AND CD_EMPRESA = " & Codigo_Empresa & " " &
-                                "AND X_TIPO = 0"
+                                "AND X_TIPO = 0 " &
+                                "AND X_ATIVO = 1"
 
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rst_Conta, str_SQL)
                     str_SQL = String.Empty
