@@ -33,9 +33,8 @@ Partial Public Class frm_Filial
                 Dim wSql As String = "SELECT * FROM DBO.SEL_PESQUISA_PERMISSOES_USUARIOS" & _
                         " WHERE (DS_NOMEFORM = '" & Name & "') AND (CD_CODUSUARIO = " & Codigo_Usuario & ")"
 
-                ' If no permission row exists for this user and form, reading the fields at EOF
-                ' raises an ADODB error. That error goes to Trata_Erros and the title stays
-                ' unchanged.
+                ' If no permission row exists for this user and form, the recordset is at EOF
+                ' and the form is treated as read-only.
                 Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, TbPermissoes, wSql)
 
                 wSql = vbNullString
@@ -45,7 +44,7 @@ Partial Public Class frm_Filial
                     'ou excluir, ele poderá apenas visualizar e imprimir, funcionando como se fosse consulta
 
 
-                    If ((!X_INCLUIR = False) And _
+                    If .EOF OrElse ((!X_INCLUIR = False) And _
                         (!X_EXCLUIR = False) And _
                         (!X_ALTERAR = False)) Then
                         ' Any single granted right keeps the full title. The suffix is appended,
