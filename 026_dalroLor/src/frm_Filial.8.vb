@@ -114,9 +114,9 @@ Partial Public Class frm_Filial
     ''' txt_Entidade. In that case it also puts the duplicate error on that field.
     ''' </summary>
     Private Function Verifica_Entidade_Filial() As Boolean
+        Dim Tb As New ADODB.Recordset
         Try
             Dim Sql As String
-            Dim Tb As New ADODB.Recordset
             With Tb
                 .ActiveConnection = ConexaoBd.CnBanco
                 ' A cursor location of 3 is client side. The RecordCount test below depends on it,
@@ -141,6 +141,8 @@ Partial Public Class frm_Filial
             Verifica_Entidade_Filial = False
         Catch ex As Exception
             Call Trata_Erros(ex.Message & ControlChars.NewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Name, Nothing)
+        Finally
+            Call Fechar_Recordset(Tb)
         End Try
     End Function
 #End Region
