@@ -134,10 +134,9 @@ Public Class frm_Filial_Configuracoes_Markup
     End Sub
     Private Sub Cancelar()
         Try
-            ' The reload-or-clear decision is taken from lbl_Cod on frm_Usuarios. When that label
-            ' is not numeric, the screen is cleared and put in new-record mode.
-            If IsNumeric(frm_Usuarios.lbl_Cod.Text) Then
-                Codigo_Pesquisado = frm_Usuarios.lbl_Cod.Text
+            ' The reload-or-clear decision is taken from whether a saved row exists for this branch
+            ' and company. When none exists, the screen is cleared and put in new-record mode.
+            If Busca_Count("TBL_EMPRESAS_FILIAIS_CONFIGURACOES_MARKUP", "CD_FILIAL = " & Codigo_Filial & " AND CD_EMPRESA = " & Codigo_Empresa) > 0 Then
                 Call Localizar()
             Else
                 Call Type_Cast(Me)
@@ -315,6 +314,7 @@ Public Class frm_Filial_Configuracoes_Markup
                 cmb_Arredondamento_Markup.SelectedIndex = .Fields("NR_ARREDONDAMENTO_MARKUP").Value
 
             End With
+            Call Loading_Fim(False)
 
             Call Controla_Botoes(4)
 
