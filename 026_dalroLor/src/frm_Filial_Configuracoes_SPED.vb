@@ -125,8 +125,7 @@ Public Class frm_Filial_Configuracoes_SPED
 
     Private Sub Cancelar()
         Try
-            If IsNumeric(frm_Usuarios.lbl_Cod.Text) Then
-                Codigo_Pesquisado = CLng(frm_Usuarios.lbl_Cod.Text)
+            If Busca_Count("TBL_EMPRESAS_FILIAIS_CONFIGURACOES_SPED", "CD_FILIAL = " & Codigo_Filial & " AND " & "CD_EMPRESA = " & Codigo_Empresa) > 0 Then
                 Call Localizar()
             Else
                 Call Type_Cast(Me)
@@ -319,6 +318,8 @@ Public Class frm_Filial_Configuracoes_SPED
                 cmbGerarMensagemPadrao0450.SelectedIndex = Convert.ToInt32(.Fields("X_GERAR_MENSAGEM_PADRAO_0450").Value)
             End With
 
+            Call Loading_Fim(False)
+
             Call Controla_Botoes(4)
 
             frm_Principal.st_Status.Text = "Pronto."
@@ -329,8 +330,6 @@ Public Class frm_Filial_Configuracoes_SPED
 
     Private Sub Novo(ByVal Comando As Byte)
         Try
-            If frm_Compras_Solicitacao.ed_Status.Text = 2 Then Exit Sub
-
             st_Status.Text = "Aguarde... Adicionando Novo Registro."
             Application.DoEvents()
 
@@ -591,11 +590,11 @@ Public Class frm_Filial_Configuracoes_SPED
 
     Private Sub cmb_C170_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmb_C170.SelectedIndexChanged
         Call HabilitarConfiguracaoC177()
-        cmb177.SelectedIndex = If(Not cmb_C170.SelectedIndex, 0, cmb177.SelectedIndex)
+        cmb177.SelectedIndex = If(cmb_C170.SelectedIndex = 0, 0, cmb177.SelectedIndex)
     End Sub
 
     Private Sub cmb_C170_65_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmb_C170_65.SelectedIndexChanged
         Call HabilitarConfiguracaoC17765()
-        cmb_C177_65.SelectedIndex = If(Not cmb_C170_65.SelectedIndex, 0, cmb_C177_65.SelectedIndex)
+        cmb_C177_65.SelectedIndex = If(cmb_C170_65.SelectedIndex = 0, 0, cmb_C177_65.SelectedIndex)
     End Sub
 End Class
