@@ -190,7 +190,7 @@ Public Class frm_Filial_Receita_Crea
 
             Centra_Pesquisa_Sem_Maximizar(frm_Configuracoes_Impressao)
 
-            Ds_Formula_Relatorio = "{SEL_EMPRESAS_FILIAIS_RECEITAS_CREA.CD_FILIAL} = " & lbl_Cod.Text
+            Ds_Formula_Relatorio = "{SEL_EMPRESAS_FILIAIS_RECEITAS_CREA.CD_RECEITA} = " & lbl_Cod.Text
 
             Centra_Relatorio("rel_Materiais_SubGrupo.lay", "RELAÇÃO DE SUBGRUPOS CADASTRADOS.", "Relatório de Sub-Grupos Cadastrados", Nothing, "", 0)
 
@@ -471,6 +471,7 @@ Public Class frm_Filial_Receita_Crea
                 If btn_Editar.Enabled = False Then
                     If MsgBox("Salvar Registro?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, My.Application.Info.Title) = MsgBoxResult.Yes Then
                         Gravar(0)
+                        If btn_Salvar.Enabled Then Exit Try
                     End If
                 End If
             End If
