@@ -88,7 +88,6 @@ Partial Public Class frm_Financeiro_Acerto_Cooperados
         Try
             frm_Nome = Me.Name
             Centra_Pesquisa(frm_PesqEntidades, "frm_Clientes", False, False)
-            lbl_Entidade.Text &= Get_Limite_Credito_Extenso(txt_Entidade.Text)
             Get_Dados_Padrao_Entidade()
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
