@@ -76,11 +76,11 @@ Partial Public Class frm_Financeiro_Agrupamento_Fatura
     End Function
 
     Private Sub Carrega_Configuracoes_Financeiras()
+        Dim Rst As New Recordset
         Try
             frm_Principal.st_Status.Text = "Aguarde... Verificando Configurações Financeiras."
             Application.DoEvents()
 
-            Dim Rst As New Recordset
             Dim SQL As String = ""
 
             With Rst
@@ -187,6 +187,8 @@ Partial Public Class frm_Financeiro_Agrupamento_Fatura
 
         Catch ex As Exception
             Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Name, Nothing)
+        Finally
+            Call Fechar_Recordset(Rst)
         End Try
     End Sub
 
