@@ -8,6 +8,7 @@ Partial Public Class frm_Entidades_Manutencao
     ''' description. An unknown code flags the box and holds focus.
     ''' </summary>
     Private Sub txt_Classificacao_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Classificacao.Validating
+        Dim rds As ADODB.Recordset = Nothing
         Try
 
             ' When the text equals Variaveis.txt_DescCampo, no lookup runs. The label and error
@@ -22,7 +23,7 @@ Partial Public Class frm_Entidades_Manutencao
                 ' UI thread.
                 Application.DoEvents()
 
-                Dim rds As New ADODB.Recordset
+                rds = New ADODB.Recordset
                 With rds
                     .ActiveConnection = CnBanco
                     ' The client cursor keeps RecordCount a real count. A server-side forward-only
@@ -60,6 +61,7 @@ Sair:
             End If
 
         Catch ex As Exception
+            Call Fechar_Recordset(rds)
             ' An exception is reported and not rethrown. Unless e.Cancel was already set, focus is
             ' allowed to move on.
             Call Trata_Erros(ex.Message & vbNewLine & _
@@ -114,6 +116,7 @@ Sair:
     ''' Same rules as the classification check, against TBL_REGIAO.
     ''' </summary>
     Private Sub txt_Regiao_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Regiao.Validating
+        Dim rds As ADODB.Recordset = Nothing
         Try
 
             If txt_Regiao.Text = Variaveis.txt_DescCampo Then Exit Sub
@@ -122,7 +125,7 @@ Sair:
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Região."
                 Application.DoEvents()
 
-                Dim rds As New ADODB.Recordset
+                rds = New ADODB.Recordset
                 With rds
                     .ActiveConnection = CnBanco
                     .CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -147,6 +150,7 @@ Sair:
             End If
 
         Catch ex As Exception
+            Call Fechar_Recordset(rds)
             Call Trata_Erros(ex.Message & vbNewLine & _
                 "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
@@ -188,6 +192,7 @@ Sair:
     ''' Same rules as the classification check, against TBL_ENTIDADES_ORIGENS.
     ''' </summary>
     Private Sub txt_Origem_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Origem.Validating
+        Dim rds As ADODB.Recordset = Nothing
         Try
 
             If txt_Origem.Text = Variaveis.txt_DescCampo Then Exit Sub
@@ -196,7 +201,7 @@ Sair:
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Origem."
                 Application.DoEvents()
 
-                Dim rds As New ADODB.Recordset
+                rds = New ADODB.Recordset
                 With rds
                     .ActiveConnection = CnBanco
                     .CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -220,6 +225,7 @@ Sair:
             End If
 
         Catch ex As Exception
+            Call Fechar_Recordset(rds)
             Call Trata_Erros(ex.Message & vbNewLine & _
                 "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
@@ -268,6 +274,7 @@ Sair:
     ''' and branch-access filter below.
     ''' </summary>
     Private Sub txt_Vendedor_Indicador_Venda_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Vendedor_Indicador_Venda.Validating
+        Dim rds As ADODB.Recordset = Nothing
         Try
 
             If txt_Vendedor_Indicador_Venda.Text = Variaveis.txt_DescCampo Then Exit Sub
@@ -276,7 +283,7 @@ Sair:
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Vendedor."
                 Application.DoEvents()
 
-                Dim rds As New ADODB.Recordset
+                rds = New ADODB.Recordset
                 With rds
                     .ActiveConnection = CnBanco
                     .CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -307,6 +314,7 @@ Sair:
             End If
 
         Catch ex As Exception
+            Call Fechar_Recordset(rds)
             Call Trata_Erros(ex.Message & vbNewLine & _
                 "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
@@ -356,6 +364,7 @@ Sair:
     ''' Same rules as the classification check, against TBL_FRETES.
     ''' </summary>
     Private Sub txt_Frete_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Frete.Validating
+        Dim rds As ADODB.Recordset = Nothing
         Try
 
             If txt_Frete.Text = Variaveis.txt_DescCampo Then Exit Sub
@@ -364,7 +373,7 @@ Sair:
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Frete."
                 Application.DoEvents()
 
-                Dim rds As New ADODB.Recordset
+                rds = New ADODB.Recordset
                 With rds
                     .ActiveConnection = CnBanco
                     .CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -388,6 +397,7 @@ Sair:
             End If
 
         Catch ex As Exception
+            Call Fechar_Recordset(rds)
             Call Trata_Erros(ex.Message & vbNewLine & _
                 "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
@@ -436,6 +446,7 @@ Sair:
     ''' Same rules as the classification check, against SEL_FINANCEIRO_MOEDAS.
     ''' </summary>
     Private Sub txt_Moeda_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Moeda.Validating
+        Dim rds As ADODB.Recordset = Nothing
         Try
 
             If txt_Moeda.Text = Variaveis.txt_DescCampo Then Exit Sub
@@ -444,7 +455,7 @@ Sair:
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Moeda."
                 Application.DoEvents()
 
-                Dim rds As New ADODB.Recordset
+                rds = New ADODB.Recordset
                 With rds
                     .ActiveConnection = CnBanco
                     .CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -468,6 +479,7 @@ Sair:
             End If
 
         Catch ex As Exception
+            Call Fechar_Recordset(rds)
             Call Trata_Erros(ex.Message & vbNewLine & _
                 "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
