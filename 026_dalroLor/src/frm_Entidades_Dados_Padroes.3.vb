@@ -279,9 +279,9 @@ Partial Public Class frm_Entidades_Dados_Padroes
         End Try
     End Sub
     Private Sub Atualiza_Item()
+        Dim rs As Recordset = New RecordsetClass
         Try
             'SISTEMA PARA REORGANIZAR A SEQUENCIA DOS ITENS
-            Dim rs As Recordset = New RecordsetClass
             With rs
                 .ActiveConnection = CnBanco
                 ' A client-side cursor makes RecordCount return the real count, which the check
@@ -311,6 +311,7 @@ Partial Public Class frm_Entidades_Dados_Padroes
             rs = Nothing
 
         Catch ex As Exception
+            Call Fechar_Recordset(rs)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
