@@ -305,6 +305,7 @@ Partial Public Class frm_Entidades_Dados_Padroes
     End Sub
 
     Private Sub txt_Carteira_Validating(sender As Object, e As CancelEventArgs) Handles txt_Carteira.Validating
+        Dim Tb As Recordset = Nothing
         Try
             ' When the field shows the txt_DescCampo text, it is not checked against the database.
             If txt_Carteira.Text = txt_DescCampo Then
@@ -323,7 +324,7 @@ Partial Public Class frm_Entidades_Dados_Padroes
             ' DoEvents lets the status text paint before the lookup query runs.
             Application.DoEvents()
 
-            Dim Tb As New Recordset
+            Tb = New Recordset
             Dim Sql As String
             With Tb
                 .ActiveConnection = CnBanco
@@ -345,6 +346,7 @@ Partial Public Class frm_Entidades_Dados_Padroes
             End With
             Tb = Nothing
         Catch ex As Exception
+            Call Fechar_Recordset(Tb)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Name, Nothing)
         End Try
     End Sub
@@ -386,6 +388,7 @@ Partial Public Class frm_Entidades_Dados_Padroes
     End Sub
 
     Private Sub txt_Vendedor_Validating(sender As Object, e As CancelEventArgs) Handles txt_Vendedor.Validating
+        Dim Tb As Recordset = Nothing
         Try
             If txt_Vendedor.Text = txt_DescCampo Then
                 Exit Sub
@@ -403,7 +406,7 @@ Partial Public Class frm_Entidades_Dados_Padroes
             ' DoEvents lets the status text paint before the seller query runs.
             Application.DoEvents()
 
-            Dim Tb As New Recordset
+            Tb = New Recordset
             Dim Sql As String
             With Tb
                 .ActiveConnection = CnBanco
@@ -429,6 +432,7 @@ Partial Public Class frm_Entidades_Dados_Padroes
             End With
             Tb = Nothing
         Catch ex As Exception
+            Call Fechar_Recordset(Tb)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Name, Nothing)
 
         End Try
