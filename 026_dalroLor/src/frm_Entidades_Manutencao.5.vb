@@ -12,6 +12,7 @@ Partial Public Class frm_Entidades_Manutencao
     ''' </summary>
     Private Sub txt_Vendedor_Validating(ByVal sender As Object, ByVal e As CancelEventArgs) Handles txt_Vendedor.Validating
 
+        Dim Rec_Pesquisa As ADODB.Recordset = Nothing
         Try
 
             ' Text equal to txt_DescCampo skips validation entirely, so the label and the error
@@ -25,7 +26,7 @@ Partial Public Class frm_Entidades_Manutencao
                 ' processes any other pending messages while validation is in progress.
                 Application.DoEvents()
 
-                Dim Rec_Pesquisa As New ADODB.Recordset
+                Rec_Pesquisa = New ADODB.Recordset
                 Dim vSql_Pesquisa As String
 
                 With Rec_Pesquisa
@@ -71,6 +72,7 @@ Partial Public Class frm_Entidades_Manutencao
 
         Catch ex As Exception
 
+            Call Fechar_Recordset(Rec_Pesquisa)
             ' The Catch never sets e.Cancel. Any query or conversion error therefore lets focus
             ' move on and leaves the label unchanged.
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
@@ -135,6 +137,7 @@ Partial Public Class frm_Entidades_Manutencao
     ''' </summary>
     Private Sub txt_Forma_Pagamento_Validating(ByVal sender As Object, ByVal e As CancelEventArgs) Handles txt_Forma_Pagamento.Validating
 
+        Dim Rec_Pesquisa As ADODB.Recordset = Nothing
         Try
 
             If txt_Forma_Pagamento.Text = txt_DescCampo Then Exit Sub
@@ -144,7 +147,7 @@ Partial Public Class frm_Entidades_Manutencao
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Forma de Pagamento."
                 Application.DoEvents()
 
-                Dim Rec_Pesquisa As New ADODB.Recordset
+                Rec_Pesquisa = New ADODB.Recordset
                 Dim vSql_Pesquisa As String
 
                 With Rec_Pesquisa
@@ -180,6 +183,7 @@ Partial Public Class frm_Entidades_Manutencao
 
         Catch ex As Exception
 
+            Call Fechar_Recordset(Rec_Pesquisa)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 
         End Try
@@ -238,6 +242,7 @@ Partial Public Class frm_Entidades_Manutencao
     ''' </summary>
     Private Sub txt_Carteira_Validating(ByVal sender As Object, ByVal e As CancelEventArgs) Handles txt_Carteira.Validating
 
+        Dim Rec_Pesquisa As ADODB.Recordset = Nothing
         Try
 
             If txt_Carteira.Text = txt_DescCampo Then Exit Sub
@@ -247,7 +252,7 @@ Partial Public Class frm_Entidades_Manutencao
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Carteira."
                 Application.DoEvents()
 
-                Dim Rec_Pesquisa As New ADODB.Recordset
+                Rec_Pesquisa = New ADODB.Recordset
                 Dim vSql_Pesquisa As String
 
                 With Rec_Pesquisa
@@ -282,6 +287,7 @@ Partial Public Class frm_Entidades_Manutencao
 
         Catch ex As Exception
 
+            Call Fechar_Recordset(Rec_Pesquisa)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 
         End Try
@@ -340,6 +346,7 @@ Partial Public Class frm_Entidades_Manutencao
     ''' </summary>
     Private Sub txt_Tabela_Preco_Validating(ByVal sender As Object, ByVal e As CancelEventArgs) Handles txt_Tabela_Preco.Validating
 
+        Dim Rec_Pesquisa As ADODB.Recordset = Nothing
         Try
 
             If txt_Tabela_Preco.Text = txt_DescCampo Then Exit Sub
@@ -349,7 +356,7 @@ Partial Public Class frm_Entidades_Manutencao
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tabela de Preço."
                 Application.DoEvents()
 
-                Dim Rec_Pesquisa As New ADODB.Recordset
+                Rec_Pesquisa = New ADODB.Recordset
                 Dim vSql_Pesquisa As String
 
                 With Rec_Pesquisa
@@ -384,6 +391,7 @@ Partial Public Class frm_Entidades_Manutencao
 
         Catch ex As Exception
 
+            Call Fechar_Recordset(Rec_Pesquisa)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 
         End Try
@@ -442,6 +450,7 @@ Partial Public Class frm_Entidades_Manutencao
     ''' </summary>
     Private Sub txt_Transportador_Validating(ByVal sender As Object, ByVal e As CancelEventArgs) Handles txt_Transportador.Validating
 
+        Dim Rec_Pesquisa As ADODB.Recordset = Nothing
         Try
 
             If txt_Transportador.Text = txt_DescCampo Then Exit Sub
@@ -451,7 +460,7 @@ Partial Public Class frm_Entidades_Manutencao
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Transportador."
                 Application.DoEvents()
 
-                Dim Rec_Pesquisa As New ADODB.Recordset
+                Rec_Pesquisa = New ADODB.Recordset
                 Dim vSql_Pesquisa As String
 
                 With Rec_Pesquisa
@@ -488,6 +497,7 @@ Partial Public Class frm_Entidades_Manutencao
 
         Catch ex As Exception
 
+            Call Fechar_Recordset(Rec_Pesquisa)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 
         End Try
@@ -546,6 +556,7 @@ Partial Public Class frm_Entidades_Manutencao
     ''' </summary>
     Private Sub txt_Tipo_Validating(ByVal sender As Object, ByVal e As CancelEventArgs) Handles txt_Tipo.Validating
 
+        Dim Rec_Pesquisa As ADODB.Recordset = Nothing
         Try
 
             If txt_Tipo.Text = txt_DescCampo Then Exit Sub
@@ -555,7 +566,7 @@ Partial Public Class frm_Entidades_Manutencao
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tipo Cliente."
                 Application.DoEvents()
 
-                Dim Rec_Pesquisa As New ADODB.Recordset
+                Rec_Pesquisa = New ADODB.Recordset
                 Dim vSql_Pesquisa As String
 
                 With Rec_Pesquisa
@@ -591,6 +602,7 @@ Partial Public Class frm_Entidades_Manutencao
 
         Catch ex As Exception
 
+            Call Fechar_Recordset(Rec_Pesquisa)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 
         End Try

@@ -8,6 +8,7 @@ Partial Public Class frm_Entidades_Manutencao
 
     Private Sub txt_Grupo_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Grupo.Validating
 
+        Dim Rst As ADODB.Recordset = Nothing
         Try
             ' When the text equals the shared Variaveis.txt_DescCampo, validation is skipped
             ' entirely: no lookup, and the label and error icon are left as they are.
@@ -20,7 +21,7 @@ Partial Public Class frm_Entidades_Manutencao
                 ' Lets the status text repaint before the query blocks the UI thread.
                 Application.DoEvents()
 
-                Dim Rst As New ADODB.Recordset
+                Rst = New ADODB.Recordset
                 Dim Cmd As ADODB.Recordset
                 Dim StrSQL As String
 
@@ -61,6 +62,7 @@ Partial Public Class frm_Entidades_Manutencao
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_Grupo, "", ErrorIconAlignment.MiddleLeft)
             End If
         Catch ex As Exception
+            Call Fechar_Recordset(Rst)
             Call Trata_Erros(ex.Message & ControlChars.NewLine & _
                              "Natureza do Evento: " & GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
@@ -120,6 +122,7 @@ Partial Public Class frm_Entidades_Manutencao
 
     Private Sub txt_UF_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_UF.Validating
 
+        Dim Rst As ADODB.Recordset = Nothing
         Try
             If txt_UF.Text = Variaveis.txt_DescCampo Then Exit Sub
 
@@ -128,7 +131,7 @@ Partial Public Class frm_Entidades_Manutencao
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando UF."
                 Application.DoEvents()
 
-                Dim Rst As New ADODB.Recordset
+                Rst = New ADODB.Recordset
                 Dim Cmd As ADODB.Recordset
                 Dim StrSQL As String
 
@@ -161,6 +164,7 @@ Partial Public Class frm_Entidades_Manutencao
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_UF, "", ErrorIconAlignment.MiddleLeft)
             End If
         Catch ex As Exception
+            Call Fechar_Recordset(Rst)
             Call Trata_Erros(ex.Message & ControlChars.NewLine & _
                              "Natureza do Evento: " & GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
