@@ -107,6 +107,7 @@ Partial Public Class frm_Financeiro_Acerto_Cooperados
         Catch ex As Exception
             ' After the error is reported the function falls through and returns Nothing, so
             ' callers receive Nothing on failure.
+            Fechar_Recordset(rsDados)
             Call Trata_Erros(ex.Message & vbCrLf & _
                              "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name,
                              Me.Name,
@@ -168,8 +169,10 @@ Partial Public Class frm_Financeiro_Acerto_Cooperados
             'GERAR CONTAS A PAGAR REFERENTE A SOMA DO SALDO
             Dim codLancamento As String = GerarContaAPagar()
 
-            MsgBox($"Operação finalizada. Lancamento: {codLancamento}", vbInformation,
-                       My.Application.Info.Title)
+            If codLancamento <> String.Empty Then
+                MsgBox($"Operação finalizada. Lancamento: {codLancamento}", vbInformation,
+                           My.Application.Info.Title)
+            End If
 
             ' The search runs again so the grid drops the entries that were just settled.
             Call btn_Pesquisar_Click(sender, e)
@@ -238,6 +241,9 @@ Partial Public Class frm_Financeiro_Acerto_Cooperados
                 ' The header is saved before any instalment. If there are no payment-term rows, or
                 ' the balance is not positive, the header stays without instalments.
                 .Update()
+                ' The instalments take the entry number the table gave the header.
+                GerarContaAPagar = CStr(!CD_LANCAMENTO)
+                .Close()
 
             End With
 
@@ -407,8 +413,8 @@ Partial Public Class frm_Financeiro_Acerto_Cooperados
             System.Windows.Forms.Application.DoEvents()
 
         Catch ex As Exception
-            ' Errors are reported here and not rethrown. The caller still receives whatever number
-            ' was generated before the failure.
+            ' Errors are reported here and not rethrown. The caller receives an empty number.
+            GerarContaAPagar = String.Empty
             Call Trata_Erros(ex.Message & vbCrLf & _
                              "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name,
                              Me.Name)
