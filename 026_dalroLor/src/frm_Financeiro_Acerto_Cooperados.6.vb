@@ -108,6 +108,8 @@ Partial Public Class frm_Financeiro_Acerto_Cooperados
             Trata_Erros(ex.Message & vbNewLine & _
                         "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, _
                         Me.Name, Nothing)
+        Finally
+            Fechar_Recordset(rst_Baixa)
         End Try
     End Sub
 
@@ -300,10 +302,12 @@ Partial Public Class frm_Financeiro_Acerto_Cooperados
             frm_Principal.st_Status.Text = "Aguarde... Marcando Todos os Títulos."
             Application.DoEvents()
             Loading_Inicia(False)
+            ' Every row ends up marked, so the totals restart at zero and take every balance once:
+            ' balances of 5,00 and 2,50 give 7,50, whether or not a row was marked before.
+            lbl_TotalReceber.Text = "0,00"
+            lbl_TotalPagar.Text = "0,00"
             For i = 0 To dgv_Contas_AReceber.RowCount - 1
                 dgv_Contas_AReceber.Rows(i).Cells("X_BAIXAR").Value = 1
-                ' Each balance is added to whatever the label already shows. A label of "10,00"
-                ' plus balances of 5,00 and 2,50 gives 17,50.
                 lbl_TotalReceber.Text = CDbl(lbl_TotalReceber.Text) + CDbl(dgv_Contas_AReceber.Rows(i).Cells("VL_SALDO").Value)
             Next
 
