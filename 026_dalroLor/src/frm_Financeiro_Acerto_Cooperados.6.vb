@@ -197,6 +197,8 @@ Partial Public Class frm_Financeiro_Acerto_Cooperados
             Trata_Erros(ex.Message & vbNewLine & _
                         "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, _
                         Me.Name, Nothing)
+        Finally
+            Fechar_Recordset(rst_Baixa)
         End Try
     End Sub
 
