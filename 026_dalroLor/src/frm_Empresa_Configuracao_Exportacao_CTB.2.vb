@@ -157,10 +157,9 @@ Partial Public Class frm_Empresa_Configuracao_Exportacao_CTB
 #Region " Cancelar "
     Private Sub Cancelar()
         Try
-            ' When lbl_Cod on frm_Usuarios holds a number, the record is loaded again through
+            ' When the company already has a saved configuration, it is loaded again through
             ' Localizar. Otherwise the fields are reset and the form goes to include mode.
-            If IsNumeric(frm_Usuarios.lbl_Cod.Text) Then
-                Codigo_Pesquisado = CLng(frm_Usuarios.lbl_Cod.Text)
+            If Busca_Count("TBL_EMPRESAS_CONFIGURACAO_EXPORTACAO_CTB", "CD_EMPRESA = " & Codigo_Empresa) > 0 Then
                 Call Localizar()
             Else
                 Call Type_Cast(Me)
