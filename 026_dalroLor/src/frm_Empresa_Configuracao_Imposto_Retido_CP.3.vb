@@ -122,10 +122,10 @@ Partial Public Class frm_Empresa_Configuracao_Imposto_Retido_CP
                 ' After an insert the new CD_ID is read from the identity value, so the form holds
                 ' the key of the row it just created.
                 lbl_ID.Text = CStr(Busca_Identity("TBL_EMPRESAS_CONFIGURACAO_IMPOSTOS_RETIDOS_GERAR_CP"))
-                Codigo_Pesquisado = CLng(ed_Item.Text)
+                Codigo_Pesquisado = CLng(lbl_ID.Text)
                 Call Localizar()
             Else
-                Codigo_Pesquisado = CLng(ed_Item.Text)
+                Codigo_Pesquisado = CLng(lbl_ID.Text)
                 Call Localizar()
             End If
 
@@ -376,9 +376,10 @@ Partial Public Class frm_Empresa_Configuracao_Imposto_Retido_CP
     ''' </summary>
     Private Sub Atualiza_Item()
 
+        Dim tbl As New Recordset
+
         Try
 
-            Dim tbl As New Recordset
             Dim SQL As String
 
             With tbl
@@ -414,6 +415,7 @@ Partial Public Class frm_Empresa_Configuracao_Imposto_Retido_CP
             tbl = Nothing
 
         Catch ex As Exception
+            Fechar_Recordset(tbl)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
 
