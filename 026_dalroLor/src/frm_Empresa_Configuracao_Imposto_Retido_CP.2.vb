@@ -200,10 +200,10 @@ Partial Public Class frm_Empresa_Configuracao_Imposto_Retido_CP
 #Region "Cancelar"
     Private Sub Cancelar()
         Try
-            ' A saved record is reloaded through Localizar by its item code. An unsaved one is
+            ' A saved record is reloaded through Localizar by its ID. An unsaved one is
             ' reset and started again as a new record, which also fetches a fresh item number.
             If IsNumeric(lbl_ID.Text) Then
-                Codigo_Pesquisado = ed_Item.Text
+                Codigo_Pesquisado = lbl_ID.Text
                 Localizar()
             Else
                 Type_Cast(Me)
