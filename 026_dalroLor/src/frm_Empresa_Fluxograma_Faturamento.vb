@@ -529,6 +529,8 @@ Public Class frm_Empresa_Fluxograma_Faturamento
             ' The first load after a new entry only sets the baseline.
             Controla_Botoes(4)
 
+            Loading_Fim(False)
+
             frm_Principal.st_Status.Text = "Pronto."
 
         Catch Ex As Exception
