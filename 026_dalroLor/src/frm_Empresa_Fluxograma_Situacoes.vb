@@ -317,15 +317,13 @@ Pula_DaqUi:
             Application.DoEvents()
             If Not IsNumeric(txt_Status_Situacao.Text) Then Call Provider_Erro(frm_Principal.ErrorProvider, txt_Status_Situacao, "Código do Status é Obrigatório.", ErrorIconAlignment.MiddleLeft)
             If IsNumeric(txt_Status_Situacao.Text) Then
-                If Not IsNumeric(lbl_ID.Text) Then
-                    ' Duplicate status is checked only on insert. Editing keeps the existing row,
-                    ' so it is not blocked by its own status.
-                    If Busca_Count("TBL_EMPRESAS_FLUXOGRAMA_SITUACOES", "CD_EMPRESA = " & Val(ed_Empresa.Text) & " AND CD_STATUS = " & txt_Status_Situacao.Text) > 0 Then
-                        MsgBox("O Status Solicitado já esta vinculado para a Empresa Atual.", vbExclamation, My.Application.Info.Title)
-                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Status_Situacao, "Código do Status já esta vinculado para a Empresa Atual.", ErrorIconAlignment.MiddleLeft)
-                        txt_Status_Situacao.Focus()
-                        Exit Sub
-                    End If
+                ' Duplicate status is checked on insert and on edit. An edited row (CD_ID = lbl_ID)
+                ' is not counted, so it is not blocked by its own status.
+                If Busca_Count("TBL_EMPRESAS_FLUXOGRAMA_SITUACOES", "CD_EMPRESA = " & Val(ed_Empresa.Text) & " AND CD_STATUS = " & txt_Status_Situacao.Text & " AND CD_ID <> " & Val(lbl_ID.Text)) > 0 Then
+                    MsgBox("O Status Solicitado já esta vinculado para a Empresa Atual.", vbExclamation, My.Application.Info.Title)
+                    Call Provider_Erro(frm_Principal.ErrorProvider, txt_Status_Situacao, "Código do Status já esta vinculado para a Empresa Atual.", ErrorIconAlignment.MiddleLeft)
+                    txt_Status_Situacao.Focus()
+                    Exit Sub
                 End If
             End If
             ' Any error still set on the shared ErrorProvider blocks the save, including errors
@@ -442,6 +440,7 @@ Pula_DaqUi:
 
             Call Carrega_Dados_Cabecalho()
             Call Controla_Botoes(4)
+            Call Loading_Fim(False)
 
             frm_Principal.st_Status.Text = "Pronto."
 
