@@ -358,21 +358,19 @@ Public Class frm_Empresa_Fluxograma_Faturamento
 
             If Not IsNumeric(txt_Status.Text) Then Provider_Erro(frm_Principal.ErrorProvider, txt_Status, "Código do Status é Obrigatório.", ErrorIconAlignment.MiddleLeft)
 
-            ' Duplicate status codes are checked only when adding. An edited step is saved without
-            ' this check.
+            ' Duplicate status codes are checked when adding and when editing. An edited step
+            ' (CD_ID = lbl_ID) is not counted, so it is not blocked by its own status.
             If IsNumeric(txt_Status.Text) Then
-                If Not IsNumeric(lbl_ID.Text) Then
-                    If Busca_Count("TBL_EMPRESAS_FLUXOGRAMA_FATURAMENTO", "CD_EMPRESA = " & Valor_Numerico(ed_Empresa.Text) & " AND CD_STATUS = " & Valor_Numerico(txt_Status.Text)) > 0 Then
-                        MsgBox("O Status Solicitado já esta vinculado para a Empresa Atual.",
-                               vbCritical,
-                               My.Application.Info.Title)
+                If Busca_Count("TBL_EMPRESAS_FLUXOGRAMA_FATURAMENTO", "CD_EMPRESA = " & Valor_Numerico(ed_Empresa.Text) & " AND CD_STATUS = " & Valor_Numerico(txt_Status.Text) & " AND CD_ID <> " & Val(lbl_ID.Text)) > 0 Then
+                    MsgBox("O Status Solicitado já esta vinculado para a Empresa Atual.",
+                           vbCritical,
+                           My.Application.Info.Title)
 
-                        Provider_Erro(frm_Principal.ErrorProvider, txt_Status, "Código do Status já esta vinculado para a Empresa Atual.", ErrorIconAlignment.MiddleLeft)
+                    Provider_Erro(frm_Principal.ErrorProvider, txt_Status, "Código do Status já esta vinculado para a Empresa Atual.", ErrorIconAlignment.MiddleLeft)
 
-                        txt_Status.Focus()
+                    txt_Status.Focus()
 
-                        Exit Sub
-                    End If
+                    Exit Sub
                 End If
             End If
 
