@@ -52,6 +52,7 @@ Partial Public Class frm_Empresa
                     .Close()
                 End With
                 rst_Pesq = Nothing
+                frm_Principal.st_Status.Text = "Pronto."
             Else
                 lbl_Conta_Contabil_Tarifa_TEF.Text = ""
                 Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Contabil_Tarifa_TEF, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
@@ -137,6 +138,7 @@ Partial Public Class frm_Empresa
                     .Close()
                 End With
                 rst_Pesq = Nothing
+                frm_Principal.st_Status.Text = "Pronto."
             Else
                 lbl_Historico_Tarifa_TEF.Text = ""
                 Provider_Erro(frm_Principal.ErrorProvider, txt_Historico_Tarifa_TEF, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)

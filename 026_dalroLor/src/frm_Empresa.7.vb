@@ -52,6 +52,7 @@ Partial Public Class frm_Empresa
             ' The recordset is opened only in this branch, so it is closed here.
             rsContaGerencial.Close()
             rsContaGerencial = Nothing
+            My.Forms.frm_Principal.st_Status.Text = "Pronto."
         Else
             lbl_ContaGerencial.Text = ""
         End If
