@@ -12,13 +12,14 @@ Partial Public Class frm_ControleEntrega
     ''' </summary>
     Private Sub GravarEntregaItensPDVPendentes(ByVal codigoLancamento As Integer, ByVal codigoEmpresa As Integer, ByVal codigoEntrega As Integer)
 
+        Dim TbItensPDV As Recordset = Nothing
+
         Try
 
             frm_Principal.st_Status.Text = "Aguarde... Iniciando Gravação de entregas das Vendas."
             Application.DoEvents()
 
             Dim SQL As String
-            Dim TbItensPDV As Recordset
 
             SQL = ""
 
@@ -100,6 +101,10 @@ Partial Public Class frm_ControleEntrega
             If TbEntrega.State = ADODB.ObjectStateEnum.adStateOpen Then TbEntrega.CancelUpdate()
             If TbEntregaItens.State = ADODB.ObjectStateEnum.adStateOpen Then TbEntregaItens.CancelUpdate()
 
+        Finally
+
+            Fechar_Recordset(TbItensPDV)
+
         End Try
 
     End Sub
@@ -110,13 +115,14 @@ Partial Public Class frm_ControleEntrega
     ''' </summary>
     Private Sub GravarEntregaItensVenda(ByVal codigoLancamento As Integer, ByVal codigoEmpresa As Integer, ByVal codigoEntrega As Integer, ByVal codigoFilial As Integer)
 
+        Dim TbItens As Recordset = Nothing
+
         Try
 
             frm_Principal.st_Status.Text = "Aguarde... Iniciando Gravação de entregas das Vendas."
             Application.DoEvents()
 
             Dim SQL As String
-            Dim TbItens As Recordset
 
             SQL = ""
 
@@ -193,6 +199,10 @@ Partial Public Class frm_ControleEntrega
             If TbEntrega.State = ADODB.ObjectStateEnum.adStateOpen Then TbEntrega.CancelUpdate()
             If TbEntregaItens.State = ADODB.ObjectStateEnum.adStateOpen Then TbEntregaItens.CancelUpdate()
 
+        Finally
+
+            Fechar_Recordset(TbItens)
+
         End Try
 
     End Sub
@@ -203,13 +213,14 @@ Partial Public Class frm_ControleEntrega
     ''' </summary>
     Private Sub GravarEntregaItensPDV(ByVal codigoLancamento As Integer, ByVal codigoEmpresa As Integer, ByVal codigoEntrega As Integer, ByVal codigoFilial As Integer)
 
+        Dim TbItens As Recordset = Nothing
+
         Try
 
             frm_Principal.st_Status.Text = "Aguarde... Iniciando Gravação de entregas das Vendas."
             Application.DoEvents()
 
             Dim SQL As String
-            Dim TbItens As Recordset
 
             SQL = ""
 
@@ -280,6 +291,10 @@ Partial Public Class frm_ControleEntrega
 
             If TbEntrega.State = ADODB.ObjectStateEnum.adStateOpen Then TbEntrega.CancelUpdate()
             If TbEntregaItens.State = ADODB.ObjectStateEnum.adStateOpen Then TbEntregaItens.CancelUpdate()
+
+        Finally
+
+            Fechar_Recordset(TbItens)
 
         End Try
 
