@@ -85,7 +85,7 @@ Partial Public Class frm_ControleEntrega
                     sSql = sSql & " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_Data_Inicial.Text), "yyyy-MM-dd  00:00:00") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_Data_Final.Text), "yyyy-MM-dd  23:59:59") & "', 102))" & vbNewLine
                 End If
             ElseIf IsDate(Mid(frm_Principal.st_Periodo.Text, 1, 10)) And IsDate(Mid(frm_Principal.st_Periodo.Text, 14, 24)) Then
-                sSql = sSql & " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & Format(CDate(Mid(frm_Principal.st_Periodo.Text, 1, 10)), "yyyy-MM-dd  00:00:00") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(Mid(frm_Principal.st_Periodo.Text, 14, 24)), "yyyy-MM-dd  00:00:00") & "', 102))" & vbNewLine
+                sSql = sSql & " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & Format(CDate(Mid(frm_Principal.st_Periodo.Text, 1, 10)), "yyyy-MM-dd  00:00:00") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(Mid(frm_Principal.st_Periodo.Text, 14, 24)), "yyyy-MM-dd  23:59:59") & "', 102))" & vbNewLine
             End If
 
             ' Index 0 means no status filter. Indexes 1 to 5 map to the literal statuses in this
