@@ -55,6 +55,12 @@ Partial Public Class frm_Correcao_Apontamentos_Producao
 
             End If
 
+            If cmb_Origem.Text = "" Then
+
+                Procedures.Provider_Erro(frm_Principal.ErrorProvider, cmb_Origem, "Origem é Obrigatória.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
+
+            End If
+
             ' Only both quantities above zero is rejected. Both at zero passes, so at most one of
             ' the two saved quantities is non-zero.
             If CDbl(txt_NrQuantidade_Positiva.Text) > 0 And CDbl(txt_NrQuantidade_Negativa.Text) > 0 Then
