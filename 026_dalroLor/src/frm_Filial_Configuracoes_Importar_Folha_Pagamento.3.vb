@@ -41,6 +41,7 @@ Partial Public Class frm_Filial_Configuracoes_Importar_Folha_Pagamento
 
                 If Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Str_Codigo, Str_Tabela, Str_Where, "", "") <> "" Then
                     MsgBox("Já Existe uma Configuração de Compras para a Filial Atual.", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, My.Application.Info.Title)
+                    Provider_Erro(frm_Principal.ErrorProvider, ed_Filial, "Já Existe uma Configuração de Compras para a Filial Atual.", ErrorIconAlignment.MiddleLeft)
                     Exit Sub
                 End If
             End If
@@ -256,7 +257,10 @@ Partial Public Class frm_Filial_Configuracoes_Importar_Folha_Pagamento
 
                 ' A disabled Edit button means a record is being edited, so the user is offered a
                 ' save before the form is cleared.
-                If Not btn_Editar.Enabled AndAlso MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then Gravar(0)
+                If Not btn_Editar.Enabled AndAlso MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then
+                    Gravar(0)
+                    If btn_Salvar.Enabled Then Exit Sub
+                End If
             End If
 
             ' With the recordset closed, the next save reopens it with the code-0 filter instead
