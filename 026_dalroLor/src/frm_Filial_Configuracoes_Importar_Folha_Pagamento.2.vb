@@ -109,7 +109,7 @@ Partial Public Class frm_Filial_Configuracoes_Importar_Folha_Pagamento
                         End If
 
                         If IsNumeric(ed_Filial.Text) Then
-                            lbl_Filial.Text = Busca_Campo_Tabela(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, "DS_FILIAL", "TBL_EMPRESAS_FILIAIS", "CD_FILIAL = " & ed_Filial.Text, "", "")
+                            lbl_Filial.Text = Busca_Campo_Tabela(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, "DS_FILIAL", "TBL_EMPRESAS_FILIAIS", "CD_FILIAL = " & ed_Filial.Text & " AND CD_EMPRESA = " & Codigo_Empresa, "", "")
                         End If
 
                         frm_Principal.ErrorProvider.Clear()
