@@ -329,12 +329,6 @@ Public Class frm_Filial_Configuracoes_Markup
         Dim Resposta As Integer
 
         Try
-            ' This check reads ed_Status on frm_Compras_Solicitacao, not on this form, and Novo
-            ' does nothing while it reads 2.
-            If frm_Compras_Solicitacao.ed_Status.Text = 2 Then
-                Exit Sub
-            End If
-
             frm_Principal.st_Status.Text = "Aguarde... Adicionando Novo Registro."
             Application.DoEvents()
 
