@@ -434,7 +434,10 @@ Public Class frm_Filial_Configuracoes_Markup_UF
                 ' Controla_Botoes disables btn_Editar while an entry is being entered or edited,
                 ' so a disabled button means unsaved input.
                 If btn_Editar.Enabled = False Then
-                    If MsgBox("Salvar Registro?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, My.Application.Info.Title) = MsgBoxResult.Yes Then Call Gravar(Comando)
+                    If MsgBox("Salvar Registro?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, My.Application.Info.Title) = MsgBoxResult.Yes Then
+                        Call Gravar(Comando)
+                        If btn_Salvar.Enabled Then Exit Sub
+                    End If
                 End If
             End If
 
@@ -494,6 +497,7 @@ Public Class frm_Filial_Configuracoes_Markup_UF
                     End If
 
                 End With
+                Call Fechar_Recordset(sCursor)
 
             End If
 
