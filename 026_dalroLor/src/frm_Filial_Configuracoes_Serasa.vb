@@ -148,9 +148,9 @@ Public Class frm_Filial_Configuracoes_Serasa
 
     Private Sub Cancelar()
         Try
-            If IsNumeric(frm_Usuarios.lbl_Cod.Text) = True Then
+            If Busca_Count("TBL_EMPRESAS_FILIAIS_CONFIGURACOES_SERASA", "CD_FILIAL = " & Codigo_Filial & " AND " & _
+                                                                        "CD_EMPRESA = " & Codigo_Empresa) > 0 Then
 
-                Codigo_Pesquisado = frm_Usuarios.lbl_Cod.Text
                 Call Localizar()
 
             Else
@@ -289,6 +289,7 @@ Public Class frm_Filial_Configuracoes_Serasa
 
             End With
 
+            Call Loading_Fim(False)
             Call Controla_Botoes(4)
 
             frm_Principal.st_Status.Text = "Pronto."
@@ -302,8 +303,6 @@ Public Class frm_Filial_Configuracoes_Serasa
     Private Sub Novo(Comando As Byte)
         Try
 
-
-            If frm_Compras_Solicitacao.ed_Status.Text = 2 Then Exit Sub
 
             st_Status.Text = "Aguarde... Adicionando Novo Registro."
             Application.DoEvents()
