@@ -311,7 +311,10 @@ Public Class frm_Filial_Configuracoes_Serasa
             ' is cleared.
             If Comando = 0 Then
                 If btn_Editar.Enabled = False Then
-                    If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then Call Gravar(0)
+                    If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then
+                        Call Gravar(0)
+                        If btn_Salvar.Enabled Then Exit Sub
+                    End If
                 End If
             End If
 
