@@ -114,10 +114,9 @@ Public Class frm_Filial_Configuracoes_Sintegra
 
     Private Sub Cancelar()
         Try
-            ' Reloading from the database discards the unsaved edits. Without a numeric code, the
-            ' screen is cleared into entry mode instead.
-            If IsNumeric(frm_Usuarios.lbl_Cod.Text) Then
-                Codigo_Pesquisado = CLng(frm_Usuarios.lbl_Cod.Text)
+            ' Reloading from the database discards the unsaved edits. With no saved row for this
+            ' branch, the screen is cleared into entry mode instead.
+            If Busca_Count("TBL_EMPRESAS_FILIAIS_CONFIGURACOES_SINTEGRA", "CD_FILIAL = " & Codigo_Filial & " AND CD_EMPRESA = " & Codigo_Empresa) > 0 Then
                 Localizar()
             Else
                 Type_Cast(Me)
@@ -249,6 +248,7 @@ Public Class frm_Filial_Configuracoes_Sintegra
                 cmb_Registro_60D.SelectedIndex = Convert.ToInt32(.Fields("X_REGISTRO_60D").Value)
                 cmb_Registro_60I.SelectedIndex = Convert.ToInt32(.Fields("X_REGISTRO_60I").Value)
             End With
+            Loading_Fim(False)
             ' Besides locking the fields, this also takes the snapshot that later edits are logged
             ' against.
             Controla_Botoes(4)
