@@ -810,7 +810,7 @@ Public Class frm_Filial_Metas_Comissao
 
         'Evita Erro de compilação ao carregar os Decimais do Banco de Dados
 
-        If IsDBNull(dgv_Detalhamento.Rows(e.RowIndex).Cells(e.ColumnIndex).Value) = True Then
+        If (dgv_Detalhamento.Columns(e.ColumnIndex).Name = "PR_DESCONTO" OrElse dgv_Detalhamento.Columns(e.ColumnIndex).Name = "PR_COMISSAO") AndAlso IsDBNull(dgv_Detalhamento.Rows(e.RowIndex).Cells(e.ColumnIndex).Value) = True Then
 
             dgv_Detalhamento.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = 0
 
