@@ -1035,7 +1035,7 @@ Public Class frm_Filial_Substituto_Tributario
             ' A non-numeric code does not cancel, so focus can still leave the field. The state
             ' label is cleared.
             If Not IsNumeric(txt_Estado.Text) Then
-                Provider_Erro(frm_Principal.ErrorProvider, txt_IE, "Código do Estado/UF é Obrigatório.", 2)
+                Provider_Erro(frm_Principal.ErrorProvider, txt_Estado, "Código do Estado/UF é Obrigatório.", 2)
                 Me.lbl_Estado.Text = ""
                 Exit Sub
             End If
