@@ -236,6 +236,8 @@ Partial Public Class frm_Filial_Configuracoes_Importar_Folha_Pagamento
                 If Not IsDBNull(.Fields("DS_CONTA_GERENCIAL").Value) Then lbl_Conta_Gerencial.Text = .Fields("DS_CONTA_GERENCIAL").Value
             End With
 
+            Loading_Fim(False)
+
             If Me.ActiveControl IsNot Nothing Then txt_DescCampo = Me.ActiveControl.Text
 
             Controla_Botoes(4)
