@@ -446,6 +446,7 @@ Public Class frm_Filial_Receita_Crea
 
             End With
 
+            Loading_Fim(False)
             Controla_Botoes(4)
 
             frm_Principal.st_Status.Text = "Pronto."
