@@ -125,6 +125,8 @@ Partial Public Class frm_Filial_Serie_NF
                 End If
             End With
 
+            Call Loading_Fim(False)
+
             If Not Me.ActiveControl Is Nothing Then txt_DescCampo = Me.ActiveControl.Text
 
             Call Controla_Botoes(Controles.Localizar)
