@@ -144,6 +144,7 @@ Partial Public Class frm_Filial_Dados_Adicionais
                 If Not IsDBNull(.Fields("DS_RESPONSAVEL_MAPAS_PF").Value) Then lbl_RespMapas_PF.Text = .Fields("DS_RESPONSAVEL_MAPAS_PF").Value
             End With
 
+            Call Loading_Fim(False)
             Call Controla_Botoes(4)
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
