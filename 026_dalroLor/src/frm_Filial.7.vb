@@ -263,6 +263,8 @@ Partial Public Class frm_Filial
 
             End With
 
+            Loading_Fim(False)
+
             ' ActiveControl is Nothing when no control has focus, so the check avoids a
             ' NullReferenceException. Since this runs after filling, it captures the loaded value.
             If Me.ActiveControl Is Nothing = False Then txt_DescCampo = Me.ActiveControl.Text
