@@ -63,4 +63,32 @@ Public Class Metas_Tests
         Assert.Equal(1, Restantes)
     End Sub
 
+    ''' <summary>
+    ''' A subgroup's commission row has no group (CD_GRUPO NULL): leaving its group code cell keeps it NULL, so the next
+    ''' save does not write 0 over it.
+    ''' </summary>
+    <Fact>
+    Public Sub Sair_do_grupo_vazio_da_comissao_o_mantem_vazio()
+        Dim Grupo As Object = Nothing
+        Tela_Teste.Executar(
+            Sub()
+                Tela_Teste.Principal_Sem_Login()
+                Using Tela As New frm_Filial_Metas_Comissao
+                    Dim Grade = Achar(Of DataGridView)(Tela, "dgv_Detalhamento")
+                    Dim Comissoes As New DataTable
+                    For Each Coluna In {"CD_ID", "NR_ANO", "CD_SUBGRUPO", "DS_SUBGRUPO", "CD_GRUPO", "DS_GRUPO", "PR_DESCONTO", "PR_COMISSAO", "BTN_EXCLUIR_COMISSAO"}
+                        Comissoes.Columns.Add(Coluna)
+                    Next
+                    Comissoes.Rows.Add(1, 2027, 7, "SEMENTES", DBNull.Value, DBNull.Value, 0, 5, "Remover")
+                    Grade.AutoGenerateColumns = False
+                    Grade.DataSource = Comissoes
+                    Dim Criada = Tela.Handle
+                    Levantar(Grade, "OnCellValidated", New DataGridViewCellEventArgs(Grade.Columns("CD_GRUPO").Index, 0))
+                    Grupo = Grade.Rows(0).Cells("CD_GRUPO").Value
+                End Using
+                Tela_Teste.Definir_Principal(Nothing)
+            End Sub)
+        Assert.IsType(Of DBNull)(Grupo)
+    End Sub
+
 End Class
