@@ -46,7 +46,9 @@ Partial Public Class frm_Custos_Orcados
                 ' The period check runs before the code test, so its prompt and any merge also
                 ' happen while editing. Only a new entry (empty code) is then diverted to the
                 ' matched record instead of being inserted.
-                If VerificaLancamentoExistenteNoPeriodo() > 0 AndAlso String.IsNullOrEmpty(txt_Codigo.Text) Then
+                Dim Lancamento_Existente As Integer = VerificaLancamentoExistenteNoPeriodo()
+                If Lancamento_Existente < 0 Then Exit Sub
+                If Lancamento_Existente > 0 AndAlso String.IsNullOrEmpty(txt_Codigo.Text) Then
                     Me.Localizar()
                     Me.Alterar()
                     txt_Codigo.Select()
@@ -249,8 +251,8 @@ Partial Public Class frm_Custos_Orcados
 #Region "Auxiliares"
 
     ''' <summary>
-    ''' Returns the CD_ID of the first stored entry whose period overlaps the one typed, or 0 when
-    ''' there is none or the check is skipped.
+    ''' Returns the CD_ID of the first stored entry whose period overlaps the one typed, 0 when
+    ''' there is none or the check is skipped, and -1 when the check fails.
     ''' </summary>
     Private Function VerificaLancamentoExistenteNoPeriodo() As Integer
 
@@ -338,7 +340,7 @@ Partial Public Class frm_Custos_Orcados
             Call Trata_Erros(ex.Message & vbNewLine &
                          "Natureza do Evento " & System.Reflection.MethodInfo.GetCurrentMethod().Name,
                          Me.Name, Nothing)
-
+            Return -1
         End Try
     End Function
 
