@@ -77,15 +77,15 @@ Partial Public Class frm_Custos_Orcados
     End Sub
 
     ''' <summary>
-    ''' This handler is also wired to txtContaGerencial, but it always passes txt_Centro_Custo.
+    ''' This handler is also wired to txtContaGerencial, so it passes the box that raised the event.
     ''' </summary>
     Private Sub txt_Centro_Custo_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Centro_Custo.GotFocus, txtContaGerencial.GotFocus
-        Call ComFocus(Me, txt_Centro_Custo, "Código do Centro de Custos.", 0)
+        Call ComFocus(Me, sender, "Código do Centro de Custos.", 0)
 
     End Sub
 
     Private Sub txt_Centro_Custo_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Centro_Custo.LostFocus, txtContaGerencial.LostFocus
-        Call SemFocus(Me, txt_Centro_Custo, 1)
+        Call SemFocus(Me, sender, 1)
     End Sub
 
     Private Sub txt_Centro_Custo_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Centro_Custo.KeyPress
