@@ -610,15 +610,16 @@ Partial Class frm_Custos_Orcados
                         ' WHERE.
                         Dim Ds_Valor As String = Replace(.Fields(Ds_Campo).Value & "", "'", "''")
                         ' For each classification the sums take every row of this user whose
-                        ' classification starts with the current value (LIKE 'value%'), but they
+                        ' classification equals the current value or starts with it and a "."
+                        ' (LIKE 'value.%'), so "10" is not summed into "1", but they
                         ' are written only to rows whose classification equals it exactly. A
                         ' parent level therefore carries the totals of everything below it.
                         ' Example: "1" has entrada 500, and "1.1" has entrada 200 and saida 50.
                         ' Rows of "1" get VL_TOTAL_ENTRADA 700, VL_TOTAL_SAIDA 50 and
                         ' VL_SALDO_MOVIMENTO 650, while rows of "1.1" get 200, 50 and 150.
-                        CnBanco.Execute("UPDATE DBO.TMP_CUSTOS SET VL_SALDO_MOVIMENTO = (SELECT SUM(VL_ENTRADA) - SUM(VL_SAIDA) FROM DBO.TMP_CUSTOS WHERE " & Ds_Campo & " LIKE '" & Ds_Valor & "%' AND CD_USUARIO = " & Codigo_Usuario & "), " & _
-                                        "VL_TOTAL_ENTRADA   = (SELECT SUM(VL_ENTRADA)                 FROM DBO.TMP_CUSTOS WHERE " & Ds_Campo & " LIKE '" & Ds_Valor & "%' AND CD_USUARIO = " & Codigo_Usuario & "), " & _
-                                        "VL_TOTAL_SAIDA     = (SELECT SUM(VL_SAIDA)                   FROM DBO.TMP_CUSTOS WHERE " & Ds_Campo & " LIKE '" & Ds_Valor & "%' AND CD_USUARIO = " & Codigo_Usuario & ")" & _
+                        CnBanco.Execute("UPDATE DBO.TMP_CUSTOS SET VL_SALDO_MOVIMENTO = (SELECT SUM(VL_ENTRADA) - SUM(VL_SAIDA) FROM DBO.TMP_CUSTOS WHERE (" & Ds_Campo & " = '" & Ds_Valor & "' OR " & Ds_Campo & " LIKE '" & Ds_Valor & ".%') AND CD_USUARIO = " & Codigo_Usuario & "), " & _
+                                        "VL_TOTAL_ENTRADA   = (SELECT SUM(VL_ENTRADA)                 FROM DBO.TMP_CUSTOS WHERE (" & Ds_Campo & " = '" & Ds_Valor & "' OR " & Ds_Campo & " LIKE '" & Ds_Valor & ".%') AND CD_USUARIO = " & Codigo_Usuario & "), " & _
+                                        "VL_TOTAL_SAIDA     = (SELECT SUM(VL_SAIDA)                   FROM DBO.TMP_CUSTOS WHERE (" & Ds_Campo & " = '" & Ds_Valor & "' OR " & Ds_Campo & " LIKE '" & Ds_Valor & ".%') AND CD_USUARIO = " & Codigo_Usuario & ")" & _
                                         "WHERE " & Ds_Campo & " = '" & Ds_Valor & "' AND CD_USUARIO = " & Codigo_Usuario)
 
                         .MoveNext()
