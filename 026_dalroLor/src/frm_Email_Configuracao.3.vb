@@ -17,7 +17,7 @@ Partial Public Class frm_Email_Configuracao
             If btn_Salvar.Enabled = False Then Exit Sub
             ' Sends a TAB so focus leaves the field being edited, which gives that field's own
             ' validation a chance to run before the error check below.
-            Call SendKeys.Send("{TAB}")
+            Call SendKeys.SendWait("{TAB}")
             frm_Principal.st_Status.Text = "Aguarde... Validando Campos Obrigatórios."
             If Not IsNumeric(txt_Filial.Text) Then
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_Filial, "O Código da Filial é Obrigatório.", ErrorIconAlignment.MiddleLeft)
