@@ -203,7 +203,7 @@ Public Class frm_Email_Enviado
                     ' is used.
                     .Open(Sql, , 2, 2)
                     Sql = String.Empty
-                ElseIf Not IsNumeric(lbl_Cod) Then
+                ElseIf Not IsNumeric(lbl_Cod.Text) Then
                     .Close()
                     Sql = "SELECT * FROM DBO.TBL_EMAIL_ENVIADO WHERE (CD_EMAIL = 0)"
                     .Open(Sql, , 2, 2)
@@ -296,13 +296,13 @@ Public Class frm_Email_Enviado
     End Sub
 
     Private Sub Localizar_Anexos()
+        Dim TbAnexo As New ADODB.Recordset
         Try
             If Not IsNumeric(lbl_Cod.Text) Then Exit Sub
 
             My.Forms.frm_Principal.st_Status.Text = "Aguarde... Buscando Registro."
             Application.DoEvents()
 
-            Dim TbAnexo As New ADODB.Recordset
             Dim Sql As String = ""
             With TbAnexo
                 .ActiveConnection = CnBanco
@@ -331,11 +331,11 @@ Public Class frm_Email_Enviado
                                 ' content; without it, a shorter attachment written over a longer
                                 ' older file would keep the old file's trailing bytes.
                                 File.CreateText(Caminho).Close()
-                                Dim arquivoCom As New FileStream(Caminho, FileMode.OpenOrCreate, FileAccess.Write)
-                                ' The MemoryStream length equals the array length, so the whole
-                                ' blob is written.
-                                arquivoCom.Write(Arquivo, 0, arquivoComparador.Length)
-                                arquivoCom.Close()
+                                Using arquivoCom As New FileStream(Caminho, FileMode.OpenOrCreate, FileAccess.Write)
+                                    ' The MemoryStream length equals the array length, so the whole
+                                    ' blob is written.
+                                    arquivoCom.Write(Arquivo, 0, arquivoComparador.Length)
+                                End Using
 
                                 ' Only names whose blob was non-null and whose path resolved
                                 ' inside the folder are listed, so each listed name has a file on
@@ -352,6 +352,7 @@ Public Class frm_Email_Enviado
 
             My.Forms.frm_Principal.st_Status.Text = "Pronto."
         Catch ex As System.Exception
+            Fechar_Recordset(TbAnexo)
             Trata_Erros(ex.Message + vbCrLf + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
