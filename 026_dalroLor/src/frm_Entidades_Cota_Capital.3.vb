@@ -6,6 +6,7 @@ Partial Public Class frm_Entidades_Cota_Capital
 
 #Region " Rotinas para Gravar Dados "
     Private Sub Gravar(ByVal Comando As Byte)
+        Dim Tb As New Recordset
         Try
             If Not btn_Salvar.Enabled Then Exit Sub
             '' Força Atualização Campos
@@ -53,7 +54,6 @@ Partial Public Class frm_Entidades_Cota_Capital
             '' Limpa O Conteudo da Mensagem...
             Procedures.Loading_Inicia(False)
             Dim Sql As New StringBuilder
-            Dim Tb As New Recordset
             With Tb
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
@@ -142,8 +142,10 @@ Partial Public Class frm_Entidades_Cota_Capital
             st_Status.Text = "Gravação Concluída com Sucesso."
             st_Status.Text = "Pronto."
         Catch ex As Exception
-            If TbCota_Capital.State = 1 AndAlso Not TbCota_Capital.BOF AndAlso Not TbCota_Capital.EOF Then TbCota_Capital.CancelUpdate()
+            If Tb.State = 1 AndAlso Not Tb.BOF AndAlso Not Tb.EOF Then Tb.CancelUpdate()
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            Fechar_Recordset(Tb)
         End Try
     End Sub
 #End Region
