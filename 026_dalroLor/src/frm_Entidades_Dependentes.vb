@@ -389,7 +389,7 @@ Public Class frm_Entidades_Dependentes
         Catch Ex As Exception
             ' Discards a pending AddNew or edit, so the recordset is not left in edit mode after a
             ' failed save.
-            Call TbEntidades_Dependentes.CancelUpdate()
+            If TbEntidades_Dependentes.State = 1 AndAlso Not TbEntidades_Dependentes.BOF AndAlso Not TbEntidades_Dependentes.EOF Then TbEntidades_Dependentes.CancelUpdate()
             Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
