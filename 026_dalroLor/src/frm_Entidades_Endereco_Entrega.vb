@@ -405,6 +405,7 @@ Public Class frm_Entidades_Endereco_Entrega
                 ' header or the grid.
                 If .RecordCount <= 0 Then
                     Call Controla_Botoes(4)
+                    Call Loading_Fim(False)
                     Exit Sub
                 End If
 
@@ -574,8 +575,8 @@ Public Class frm_Entidades_Endereco_Entrega
                 End If
             End If
 
-            ' This is the only place that stops the indicator started by Loading_Inicia in Gravar,
-            ' Localizar and Excluir. A path that never reaches this method leaves it running.
+            ' This stops the indicator started by Loading_Inicia in Gravar, Localizar and Excluir.
+            ' Localizar's exit for an item not found stops it itself.
             Call Loading_Fim(False)
 
             Sql = String.Empty
