@@ -737,6 +737,9 @@ Public Class frm_Entidades_Centro_Custos
                     Select Case MsgBox(Me.Text & " não salvo." & vbCr & "Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNoCancel + MsgBoxStyle.DefaultButton3, My.Application.Info.Title)
                         Case MsgBoxResult.Yes
                             Call Gravar(0)
+                            ' A save stopped by a check with no field error (duplicate, cost center)
+                            ' leaves Salvar enabled, and the form stays open with the entry.
+                            If btn_Salvar.Enabled Then e.Cancel = True : Exit Sub
                         Case MsgBoxResult.No
                             frm_Principal.ErrorProvider.Clear()
                             ' When the main window is closing, the form is disposed directly after
