@@ -243,7 +243,7 @@ Public Class frm_Entidades_Configuracao_Impostos
 
             Centra_Pesquisa_Sem_Maximizar(frm_Configuracoes_Impressao)
 
-            Ds_Formula_Relatorio = "{SEL_ENTIDADES_CONFIGURACAO_IMPOSTOS.CD_CONFIGURACAO} = " & ed_Entidade.Text
+            Ds_Formula_Relatorio = "{SEL_ENTIDADES_CONFIGURACAO_IMPOSTOS.CD_CONFIGURACAO} = " & lbl_ID.Text
 
             ' Chama Rotina de Relatorios.
             Centra_Relatorio("rel_Grade_Tributaria.lay", "GRADE TRIBUTÁRIA.", "Relatório de Grade Tributária", New Opcoes_Relatorio(True, True), "", 0)
