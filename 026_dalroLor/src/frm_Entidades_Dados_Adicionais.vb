@@ -846,11 +846,11 @@ Public Class frm_Entidades_Dados_Adicionais
         Me.WindowState = FormWindowState.Maximized
     End Sub
 
-    Private Sub txt_DtLibera_Venda_PF_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DtLibera_Venda_PF.GotFocus, txtDataLiberaVendaExercito.GotFocus
+    Private Sub txt_DtLibera_Venda_PF_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DtLibera_Venda_PF.GotFocus
         Call ComFocus(Me, Me.txt_DtLibera_Venda_PF, "Data Liberada para Venda Polícia Federal.", 0)
     End Sub
 
-    Private Sub txt_DtLibera_Venda_PF_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DtLibera_Venda_PF.LostFocus, txtDataLiberaVendaExercito.LostFocus
+    Private Sub txt_DtLibera_Venda_PF_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DtLibera_Venda_PF.LostFocus
         Call SemFocus(Me, Me.txt_DtLibera_Venda_PF, 1)
     End Sub
     Private Sub txt_DtLibera_Venda_PF_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_DtLibera_Venda_PF.KeyPress, txtDataLiberaVendaExercito.KeyPress
@@ -972,18 +972,18 @@ Public Class frm_Entidades_Dados_Adicionais
             frm_Nome = Me.Name & "_Policia_Federal"
 
             ' Only the digits go to the clipboard: "12.345.678/0001-90" becomes "12345678000190".
-            If Trim(frm_Clientes.txt_NrCNPJ.Text) <> "" Then
+            If frm_Chamou_Local = "frm_Clientes" AndAlso Trim(frm_Clientes.txt_NrCNPJ.Text) <> "" Then
                 Clipboard.SetText(Replace(Replace(Replace(frm_Clientes.txt_NrCNPJ.Text, ".", ""), "/", ""), "-", ""))
             End If
 
             Call Centra_Pesquisa(frm_WebBrowser, "", False, False)
         End If
     End Sub
-    Private Sub txt_DtProtocolo_PF_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DtProtocolo_PF.GotFocus, txtDataProtocoloExercito.GotFocus
+    Private Sub txt_DtProtocolo_PF_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DtProtocolo_PF.GotFocus
         Call ComFocus(Me, Me.txt_DtProtocolo_PF, "Data de Protocolo Polícia Federal.", 0)
     End Sub
 
-    Private Sub txt_DtProtocolo_PF_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DtProtocolo_PF.LostFocus, txtDataProtocoloExercito.LostFocus
+    Private Sub txt_DtProtocolo_PF_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DtProtocolo_PF.LostFocus
         Call SemFocus(Me, Me.txt_DtProtocolo_PF, 1)
     End Sub
 
@@ -1193,6 +1193,12 @@ Public Class frm_Entidades_Dados_Adicionais
         End If
     End Sub
 
+    Private Sub txtDataProtocoloExercito_GotFocus(sender As Object, e As EventArgs) Handles txtDataProtocoloExercito.GotFocus
+        Call ComFocus(Me, Me.txtDataProtocoloExercito, "Data de Protocolo Exército.", 0)
+    End Sub
+    Private Sub txtDataProtocoloExercito_LostFocus(sender As Object, e As EventArgs) Handles txtDataProtocoloExercito.LostFocus
+        Call SemFocus(Me, Me.txtDataProtocoloExercito, 1)
+    End Sub
     Private Sub txtDataProtocoloExercito_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtDataProtocoloExercito.Validating
         Try
             If Trim(Me.txtDataProtocoloExercito.Text) <> "" Then
@@ -1204,6 +1210,12 @@ Public Class frm_Entidades_Dados_Adicionais
         Catch Ex As Exception
             Call Trata_Erros(Ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
+    End Sub
+    Private Sub txtDataLiberaVendaExercito_GotFocus(sender As Object, e As EventArgs) Handles txtDataLiberaVendaExercito.GotFocus
+        Call ComFocus(Me, Me.txtDataLiberaVendaExercito, "Data Liberada para Venda Exército.", 0)
+    End Sub
+    Private Sub txtDataLiberaVendaExercito_LostFocus(sender As Object, e As EventArgs) Handles txtDataLiberaVendaExercito.LostFocus
+        Call SemFocus(Me, Me.txtDataLiberaVendaExercito, 1)
     End Sub
     Private Sub txtDataLiberaVendaExercito_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtDataLiberaVendaExercito.Validating
         Try
