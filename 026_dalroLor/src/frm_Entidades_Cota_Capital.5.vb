@@ -606,7 +606,7 @@ Partial Public Class frm_Entidades_Cota_Capital
 
             GerarContabilizacao(codigoLancamentoCR, OrigemContabilizacao.COTA_CAPITAL)
 
-            MsgBox("Parcelas Geradas com Sucesso.",
+            If Parcelas_AReceber_Geradas Then MsgBox("Parcelas Geradas com Sucesso.",
                    vbOKOnly,
                    My.Application.Info.Title)
 

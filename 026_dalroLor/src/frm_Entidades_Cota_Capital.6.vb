@@ -6,6 +6,7 @@ Partial Public Class frm_Entidades_Cota_Capital
     Inherits System.Windows.Forms.Form
 
     Private Parcelas_APagar_Geradas As Boolean
+    Private Parcelas_AReceber_Geradas As Boolean
 
     ''' <summary>
     ''' Saves the payable title for the share subscription, then writes its instalments and, when
@@ -133,6 +134,7 @@ Partial Public Class frm_Entidades_Cota_Capital
     ''' txt_Carteira.Text.
     ''' </summary>
     Private Sub Documento_Gera_Parcelas_AReceber(ByVal Cod_Lancamento As Integer, ByVal Nr_Parcelas As String)
+        Parcelas_AReceber_Geradas = False
         Try
             Dim var_dias As Integer
             Dim Data_Vencimento As Date
@@ -242,6 +244,7 @@ Partial Public Class frm_Entidades_Cota_Capital
                         ")")
                         var_dias = var_dias + 30
                     Next
+                    Parcelas_AReceber_Geradas = True
                 End If
             Else
                 MsgBox("Documento sem Valor Financeiro.", MsgBoxStyle.Critical, My.Application.Info.Title)
