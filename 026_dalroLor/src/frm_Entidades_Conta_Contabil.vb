@@ -523,6 +523,7 @@ Public Class frm_Entidades_Conta_Contabil
                 If .RecordCount <= 0 Then
 
                     Call Controla_Botoes(4)
+                    Call Loading_Fim(False)
 
                     Exit Sub
 
@@ -556,6 +557,7 @@ Public Class frm_Entidades_Conta_Contabil
 
             Call Carrega_Dados_Cabecalho()
             Call Controla_Botoes(4)
+            Call Loading_Fim(False)
 
             frm_Principal.st_Status.Text = "Pronto."
 
