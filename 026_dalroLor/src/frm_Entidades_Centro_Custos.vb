@@ -436,6 +436,7 @@ Public Class frm_Entidades_Centro_Custos
                 If Not btn_Editar.Enabled Then
                     If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = vbYes Then
                         Call Gravar(0)
+                        If btn_Salvar.Enabled Then Exit Sub
                     End If
                 End If
             End If

@@ -487,7 +487,7 @@ Public Class frm_Entidades_Condicoes_Especiais
 
                 'Pergunta se estava editando um registro, para salvar antes de começar outro.
                 If Not btn_Editar.Enabled Then
-                    If MsgBox("Salvar Registro?", vbQuestion + vbYesNo, My.Application.Info.Title) = vbYes Then Call Gravar(0)
+                    If MsgBox("Salvar Registro?", vbQuestion + vbYesNo, My.Application.Info.Title) = vbYes Then Call Gravar(0) : If btn_Salvar.Enabled Then Exit Sub
                 End If
             End If
 

@@ -617,6 +617,7 @@ Public Class frm_Entidades_Configuracao_Impostos
                 If btn_Editar.Enabled = False Then
                     If MsgBox("Salvar Registro?", vbQuestion + vbYesNo, My.Application.Info.Title) = vbYes Then
                         Call Gravar(0)
+                        If btn_Salvar.Enabled = True Then Exit Sub
                     End If
                 End If
             End If

@@ -249,6 +249,7 @@ Partial Public Class frm_Entidades_Cota_Capital
                     If MsgBox("Salvar Registro?", MsgBoxStyle.Question + vbYesNo + vbDefaultButton1, My.Application.Info.Title) = MsgBoxResult.Yes Then
                         '' Rotina para Gravar Dados
                         Gravar(0)
+                        If btn_Salvar.Enabled Then Exit Sub
                     End If
                 End If
             End If

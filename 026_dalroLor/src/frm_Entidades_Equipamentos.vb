@@ -487,6 +487,7 @@ Public Class frm_Entidades_Equipamentos
                 If btn_Editar.Enabled = False Then
                     If MsgBox("Salvar Registro?", vbQuestion + vbYesNo, My.Application.Info.Title) = vbYes Then
                         Call Gravar(Nothing)
+                        If btn_Salvar.Enabled = True Then Exit Sub
                     End If
                 End If
             End If
