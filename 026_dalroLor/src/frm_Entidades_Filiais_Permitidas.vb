@@ -1062,6 +1062,7 @@ Sair:       st_Status.Text = "Pronto."
     Private Sub btn_Excluir_Multiplo_Click(sender As System.Object, e As System.EventArgs) Handles btn_Excluir_Multiplo.Click
         Try
             If dgv_Detalhamento.RowCount <= 0 Then Exit Sub
+            If TbPermissoes.Fields.Item("X_EXCLUIR").Value = False Then Exit Sub
 
             If MsgBox("Confirma Exclusão de Todas as Filial Autorizadas?", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = MsgBoxResult.No Then Exit Sub
 
