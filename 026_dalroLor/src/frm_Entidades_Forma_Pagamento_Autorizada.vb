@@ -843,6 +843,7 @@ Public Class frm_Entidades_Forma_Pagamento_Autorizada
                         MsgBox("NÃO EXISTEM FORMAS DE PAGAMENTO PARA EXCLUIR COM ESTA FORMA DE PAGAMENTO VINCULADA.", MsgBoxStyle.Information, My.Application.Info.Title)
                     End If
                 End With
+                Call Fechar_Recordset(TbFormaPagto)
 
                 Call Carrega_Totais_Itens()
                 Call Novo(2)
