@@ -298,7 +298,7 @@ Public Class frm_Entidades_Metas
     Private Sub Carrega_Grid_Itens()
         Try
 
-            Dim X_Where As String = "(CD_EMPRESA = " & Codigo_Empresa & ") AND (CD_FILIAL = " & Codigo_Filial & ")"
+            Dim X_Where As String = "(CD_EMPRESA = " & Codigo_Empresa & ") AND (CD_FILIAL = " & If(IsNumeric(ed_Filial.Text), ed_Filial.Text, CStr(Codigo_Filial)) & ")"
 
             If IsNumeric(txt_Vendedor.Text) Then
 
@@ -739,7 +739,7 @@ Public Class frm_Entidades_Metas
 
             If IsNumeric(txt_Produto.Text) Then
 
-                If Busca_Count("TBL_ENTIDADES_METAS", "(CD_EMPRESA = " & Variaveis.Codigo_Empresa & ") AND (CD_FILIAL = " & Variaveis.Codigo_Filial & ") AND (CD_MATERIAL = " & txt_Produto.Text & ") AND (CD_ENTIDADE = " & txt_Vendedor.Text & ") AND (NR_ANO = " & txt_NrAno.Text & ")") > 0 Then
+                If Busca_Count("TBL_ENTIDADES_METAS", "(CD_EMPRESA = " & Variaveis.Codigo_Empresa & ") AND (CD_FILIAL = " & ed_Filial.Text & ") AND (CD_MATERIAL = " & txt_Produto.Text & ") AND (CD_ENTIDADE = " & txt_Vendedor.Text & ") AND (NR_ANO = " & txt_NrAno.Text & ")") > 0 Then
                     MsgBox("Já Existe uma Meta para o Ano/Produto Informado.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                     txt_Produto.Focus()
                     Exit Sub
@@ -747,7 +747,7 @@ Public Class frm_Entidades_Metas
 
             ElseIf IsNumeric(txt_SubGrupo.Text) Then
 
-                If Busca_Count("TBL_ENTIDADES_METAS", "(CD_EMPRESA = " & Variaveis.Codigo_Empresa & ") AND (CD_FILIAL = " & Variaveis.Codigo_Filial & ") AND (CD_SUBGRUPO = " & txt_SubGrupo.Text & ") AND (CD_ENTIDADE = " & txt_Vendedor.Text & ") AND (NR_ANO = " & txt_NrAno.Text & ")") > 0 Then
+                If Busca_Count("TBL_ENTIDADES_METAS", "(CD_EMPRESA = " & Variaveis.Codigo_Empresa & ") AND (CD_FILIAL = " & ed_Filial.Text & ") AND (CD_SUBGRUPO = " & txt_SubGrupo.Text & ") AND (CD_ENTIDADE = " & txt_Vendedor.Text & ") AND (NR_ANO = " & txt_NrAno.Text & ")") > 0 Then
                     MsgBox("Já Existe uma Meta para o Ano/SubGrupo Informado.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                     txt_SubGrupo.Focus()
                     Exit Sub
@@ -755,7 +755,7 @@ Public Class frm_Entidades_Metas
 
             Else
 
-                If Busca_Count("TBL_ENTIDADES_METAS", "(CD_EMPRESA = " & Variaveis.Codigo_Empresa & ") AND (CD_FILIAL = " & Variaveis.Codigo_Filial & ") AND (CD_ENTIDADE = " & txt_Vendedor.Text & ") AND (NR_ANO = " & txt_NrAno.Text & ")") > 0 Then
+                If Busca_Count("TBL_ENTIDADES_METAS", "(CD_EMPRESA = " & Variaveis.Codigo_Empresa & ") AND (CD_FILIAL = " & ed_Filial.Text & ") AND (CD_ENTIDADE = " & txt_Vendedor.Text & ") AND (NR_ANO = " & txt_NrAno.Text & ")") > 0 Then
                     MsgBox("Já Existe uma Meta o Ano Informado.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                     txt_NrAno.Focus()
                     Exit Sub
@@ -795,7 +795,11 @@ Public Class frm_Entidades_Metas
 
             Cmd_Insert.Execute()
 
+            Dim X_Filial As String = ed_Filial.Text
+            Dim X_Ds_Filial As String = lbl_Filial.Text
             Novo(0)
+            ed_Filial.Text = X_Filial
+            lbl_Filial.Text = X_Ds_Filial
             Gravar(0)
             Carrega_Grid_Itens()
 
