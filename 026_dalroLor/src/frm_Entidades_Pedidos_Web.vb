@@ -339,6 +339,8 @@ Public Class frm_Entidades_Pedidos_Web
     End Sub
     Private Sub Gravar_Usuarios_Pedido_WEB(ByVal X_excluir As Boolean)
 
+        Dim oCn As ADODB.Connection = Nothing
+
         Try
 
             Dim Ds_inquilino As String
@@ -358,7 +360,7 @@ Public Class frm_Entidades_Pedidos_Web
 
             Conexao_ADO = "Provider=SQLOLEDB.1;Password=<password>;Persist Security Info=True;User ID=sa;Initial Catalog=MasterWEB;Data Source=203.0.113.10"
 
-            Dim oCn As ADODB.Connection = New ADODB.ConnectionClass
+            oCn = New ADODB.ConnectionClass
             With oCn
                 If oCn.State = 1 Then oCn.Close()
                 .ConnectionTimeout = 120
@@ -393,7 +395,7 @@ Public Class frm_Entidades_Pedidos_Web
                         .CursorLocation = ADODB.CursorLocationEnum.adUseClient
                         If .State = ADODB.ObjectStateEnum.adStateOpen Then .Close()
 
-                        ADO = "SELECT * FROM usuarios WHERE Login = '" & Replace(txt_Login.Text, "'", "''") & "' AND [CNPJ] = '" & Replace(Nr_CNPJ_Empresa, "'", "''") & "' AND idintegracao = " & txt_Entidade.Text & ";"
+                        ADO = "SELECT * FROM usuarios WHERE Login = '" & Replace(txt_Login.Text, "'", "''") & "' AND [CNPJ] = '" & Replace(Nr_CNPJ_Empresa, "'", "''") & "' AND idintegracao <> " & txt_Entidade.Text & ";"
 
                         .Open(ADO, , CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockPessimistic)
                         ADO = String.Empty
@@ -498,6 +500,8 @@ Public Class frm_Entidades_Pedidos_Web
 
         Catch Ex As Exception
             Trata_Erros(Ex.Message + Chr(13) + Reflection.MethodBase.GetCurrentMethod.Name, Me.Name)
+        Finally
+            If oCn IsNot Nothing AndAlso oCn.State = ADODB.ObjectStateEnum.adStateOpen Then oCn.Close()
         End Try
 
     End Sub
@@ -958,7 +962,7 @@ Public Class frm_Entidades_Pedidos_Web
                     .ActiveConnection = ConexaoBd.CnBanco
                     .CursorLocation = CursorLocationEnum.adUseClient
 
-                    Ds_Sql = "SELECT Clifor_Codigo, Clifor_Nome, dbo.Tabela_Situacao_Tabelas.Ds_Situacao FROM Clifor LEFT OUTER JOIN dbo.Tabela_Situacao_Tabelas ON dbo.Clifor.Situacao = dbo.Tabela_Situacao_Tabelas.Id_Iten LEFT OUTER JOIN dbo.Tabela_Situacao_Cadastro ON dbo.Clifor.Situacao_Cadastro = dbo.Tabela_Situacao_Cadastro.Id_Iten WHERE (dbo.Clifor.Clifor_Codigo <> 0) AND (dbo.Clifor.Clifor_Codigo = '" & txt_Entidade.Text & "')"
+                    Ds_Sql = "SELECT Clifor_Codigo, Clifor_Nome, dbo.Tabela_Situacao_Tabelas.Ds_Situacao, Usuarios_Web.Login FROM Clifor LEFT OUTER JOIN Usuarios_Web ON dbo.Clifor.Clifor_Codigo = Usuarios_Web.Codigo LEFT OUTER JOIN dbo.Tabela_Situacao_Tabelas ON dbo.Clifor.Situacao = dbo.Tabela_Situacao_Tabelas.Id_Iten LEFT OUTER JOIN dbo.Tabela_Situacao_Cadastro ON dbo.Clifor.Situacao_Cadastro = dbo.Tabela_Situacao_Cadastro.Id_Iten WHERE (dbo.Clifor.Clifor_Codigo <> 0) AND (dbo.Clifor.Clifor_Codigo = '" & txt_Entidade.Text & "')"
                     Ds_Sql = Ds_Sql & " OR (dbo.Clifor.Clifor_Nome LIKE '%" & txt_Entidade.Text & "%')"
 
                     Call Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, X_Rst, Ds_Sql)
