@@ -491,7 +491,7 @@ Public Class frm_Entidades_Servicos_Autorizados
         Catch Ex As Exception
             ' This drops a pending AddNew or edit, so a failed save leaves nothing half-written on
             ' the recordset.
-            Call TbServicos_Autorizados.CancelUpdate()
+            If TbServicos_Autorizados.State = 1 AndAlso Not TbServicos_Autorizados.BOF AndAlso Not TbServicos_Autorizados.EOF Then Call TbServicos_Autorizados.CancelUpdate()
             Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
 
         End Try
