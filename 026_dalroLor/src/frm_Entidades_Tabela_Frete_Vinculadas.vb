@@ -1110,6 +1110,7 @@ Public Class frm_Entidades_Tabela_Frete_Vinculadas
             ' Deletion is by CD_ID for every row the grid shows, which is every link of this
             ' entity. No renumbering is needed, because no item remains.
             If dgv_Detalhamento.RowCount <= 0 Then Exit Sub
+            If TbPermissoes!X_EXCLUIR = False Then Exit Sub
 
             'Pergunta se tem certeza de apagar todos
             If MsgBox("Confirma Exclusão de Todas as Tabelas de Frete Vinculadas?", vbQuestion + vbYesNo + vbDefaultButton2, My.Application.Info.Title) = MsgBoxResult.No Then Exit Sub
