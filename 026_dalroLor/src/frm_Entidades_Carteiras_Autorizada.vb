@@ -863,6 +863,7 @@ Public Class frm_Entidades_Carteiras_Autorizada
         Try
             ' Nothing to delete when the grid is empty, so no confirmation is shown.
             If dgv_Detalhamento.RowCount <= 0 Then Exit Sub
+            If TbPermissoes("X_EXCLUIR").Value = False Then Exit Sub
             If MsgBox("Confirma Exclusão de Todas as Carteira Autorizadas?", vbQuestion + vbYesNo + vbDefaultButton2, My.Application.Info.Title) = vbNo Then Exit Sub
 
             ' Deletes each row by CD_ID using the grid as it was loaded. No renumbering is needed
