@@ -922,6 +922,9 @@ Public Class frm_Entidades_Centro_Custos
             If dgv_Detalhamento.RowCount <= 0 Then
                 Exit Sub
             End If
+            If TbPermissoes.Fields("X_EXCLUIR").Value = False Then
+                Exit Sub
+            End If
             If MsgBox("Confirma Exclusão de Todas as Carteira Autorizadas?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = vbNo Then
                 Exit Sub
             End If
