@@ -1124,6 +1124,7 @@ Public Class frm_Entidades_Equipamentos
 
         Try
             If dgv_Detalhamento.RowCount <= 0 Then Exit Sub
+            If TbPermissoes.Fields("X_EXCLUIR").Value = False Then Exit Sub
             If MsgBox("Confirma Exclusão de Todos os Equipamentos?", vbQuestion + vbYesNo + vbDefaultButton2, My.Application.Info.Title) = vbNo Then Exit Sub
 
             For I As Integer = 0 To dgv_Detalhamento.RowCount - 1
