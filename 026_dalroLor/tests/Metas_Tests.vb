@@ -91,4 +91,28 @@ Public Class Metas_Tests
         Assert.IsType(Of DBNull)(Grupo)
     End Sub
 
+    ''' <summary>
+    ''' Logged in on branch 1, the user types branch 2 in the goal screen of entities and adds the year 2027 for seller 7,
+    ''' which branch 2 already has: the goal is refused as already there, and branch 2 keeps one goal for that year.
+    ''' </summary>
+    <Fact>
+    Public Sub Meta_de_outra_filial_ja_existente_e_recusada()
+        Dim Metas As String() = Nothing
+        Dim Mensagens = Tela_Teste.Na_Filial("g7_metas_filial", "CREATE TABLE TBL_ENTIDADES_METAS (CD_META SERIAL, CD_EMPRESA INT, CD_FILIAL INT, CD_ENTIDADE INT, DS_ENTIDADE VARCHAR(60), " &
+                                                             "NR_ANO INT, CD_USUARIO INT, CD_USUARIOAT INT, CD_MATERIAL INT, DS_MATERIAL VARCHAR(60), CD_SUBGRUPO INT, DS_SUBGRUPO VARCHAR(60)); " &
+                                                             "INSERT INTO TBL_ENTIDADES_METAS (CD_EMPRESA, CD_FILIAL, CD_ENTIDADE, NR_ANO) VALUES (1, 2, 7, 2027)", AddressOf Tela_Teste.Sem_Dialeto,
+            Sub()
+                Variaveis.Dt_Servidor_Login = New Date(2026, 3, 1).ToShortDateString()
+                Using Tela As New frm_Entidades_Metas
+                    Achar(Of TextBox)(Tela, "ed_Filial").Text = "2"
+                    Achar(Of TextBox)(Tela, "txt_Vendedor").Text = "7"
+                    Achar(Of TextBox)(Tela, "txt_NrAno").Text = "2027"
+                    Levantar(Achar(Of Button)(Tela, "btn_Adicionar_Intervalo"), "OnClick", EventArgs.Empty)
+                End Using
+                Metas = Tela_Teste.Linhas("SELECT CD_META FROM TBL_ENTIDADES_METAS WHERE CD_FILIAL = 2 AND CD_ENTIDADE = 7 AND NR_ANO = 2027")
+            End Sub)
+        Assert.Contains("Já Existe uma Meta o Ano Informado.", Mensagens)
+        Assert.Single(Metas)
+    End Sub
+
 End Class
