@@ -589,6 +589,7 @@ Partial Public Class frm_Custos_Desdobramentos
 
                                             x_Vlr_Juros = frm_Financeiro_Baixa_Titulos_Baixa.txt_VlJuros.Text
                                             If Not IsNumeric(x_Vlr_Juros) Then x_Vlr_Juros = 0
+                                            If Not IsNumeric(x_Vlr_Desconto) Then x_Vlr_Desconto = 0
                                             ' Example: 1000 received + 20 interest - 5 discount =
                                             ' 1015, or 1020 when the flag is off.
                                             ed_VlTotal.Text = CDbl(ed_VlTotal.Text) + x_Vlr_Juros - x_Vlr_Desconto
