@@ -87,4 +87,58 @@ Public Class Custos_Desdobramentos_Tests
         Assert.DoesNotContain(Mensagens, Function(m) m IsNot Nothing AndAlso m.Contains("configuração para a pesquisa"))
     End Sub
 
+    ''' <summary>
+    ''' The same screen opened by projection 7 (origin 21) imports a split file named in capitals, DESDOBRAMENTO.CSV, whose
+    ''' one row (";centre;...;date;competence;;percent;value") names cost centre 999, which the company lacks. The file is
+    ''' read as the semicolon text it is, whatever the case of its extension, so its row is checked and refused with that
+    ''' centre named (it was handed to the Excel provider as a workbook, which failed, and nothing was imported).
+    ''' </summary>
+    <Fact>
+    Public Sub Arquivo_CSV_em_maiusculas_e_lido_como_texto()
+        Dim Mensagens = Tela_Teste.Executar(
+            Sub()
+                Tela_Teste.Principal_Sem_Login()
+                System.Configuration.ConfigurationManager.RefreshSection("connectionStrings")
+                Tela_Teste.Em_Esquema(Esquema & "_csv",
+                    "CREATE TABLE TBL_EMPRESAS_FILIAIS (CD_EMPRESA INT, CD_FILIAL INT, NR_REGIME_APURACAO_CUSTOS INT); " &
+                    "INSERT INTO TBL_EMPRESAS_FILIAIS VALUES (1, 1, 3); " &
+                    "CREATE TABLE SEL_PESQUISA_PERMISSOES_USUARIOS (DS_NOMEFORM VARCHAR(60), CD_CODUSUARIO INT, X_INCLUIR BOOLEAN, X_ALTERAR BOOLEAN, X_EXCLUIR BOOLEAN); " &
+                    "INSERT INTO SEL_PESQUISA_PERMISSOES_USUARIOS VALUES ('frm_Custos_Desdobramentos', 1, TRUE, TRUE, TRUE); " &
+                    "CREATE TABLE SEL_FINANCEIRO_PROJECOES (CD_LANCAMENTO INT, CD_ENTIDADE INT, DS_ENTIDADE VARCHAR(40), DT_LANCAMENTO TIMESTAMP, DS_LOGIN VARCHAR(20), VL_LANCAMENTO NUMERIC(15,2)); " &
+                    "INSERT INTO SEL_FINANCEIRO_PROJECOES VALUES (7, 40, 'FORNECEDOR QUARENTA', '2024-03-05', 'ANA', 1000); " &
+                    "CREATE TABLE SEL_FINANCEIRO_CONFIGURACOES (CD_EMPRESA INT, CD_FILIAL INT, X_DEDUZIR_DESCONTO_CUSTO_CR BOOLEAN, X_DEDUZIR_DESCONTO_CUSTO_CP BOOLEAN, " &
+                    "X_DEDUZIR_DESCONTO_CUSTO_NOTA_VENDA BOOLEAN, X_DEDUZIR_DESCONTO_CUSTO_OUTRAS_NOTAS BOOLEAN, X_SUGERIR_DATA_LANCAMENTO_DESDOBRO_IGUAL_LCTO BOOLEAN, NR_CASAS_DECIMAIS_PERCENTUAL_CUSTO INT); " &
+                    "INSERT INTO SEL_FINANCEIRO_CONFIGURACOES VALUES (1, 1, FALSE, FALSE, FALSE, FALSE, FALSE, 2); " &
+                    "CREATE TABLE SEL_CONFIGURACOES_PADRAO_SISTEMA (X_CONTA_GERENCIAL_OBRIGATORIA BOOLEAN); " &
+                    "CREATE TABLE TBL_EMPRESAS_CONFIGURACAO_EXPORTACAO_CTB (CD_EMPRESA INT, X_DISTRIBUIR_CENTRO_CUSTO_PLANO_CONTAS_GERENCIAL BOOLEAN); " &
+                    "CREATE TABLE SEL_CUSTOS_CENTRO_CUSTOS (CD_CENTRO_CUSTO INT, CD_EMPRESA INT, X_ATIVO INT, X_TIPO_CONTA CHAR(1)); " &
+                    "INSERT INTO SEL_CUSTOS_CENTRO_CUSTOS VALUES (100, 1, 1, 'A')",
+                    AddressOf Traducao,
+                    Sub()
+                        Variaveis.Codigo_Empresa = 1
+                        Variaveis.Codigo_Filial = 1
+                        Variaveis.Codigo_Usuario = 1
+                        Variaveis.Cod_Grupo_Usuario = ""
+                        Variaveis.frm_Nome = ""
+                        Variaveis.Codigo_Pesquisado = 0
+                        Dim Pasta = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), Esquema & "_csv")).FullName
+                        Dim Arquivo = IO.Path.Combine(Pasta, "DESDOBRAMENTO.CSV")
+                        IO.File.WriteAllLines(Arquivo, {";999;;;;05/03/2024;01/03/2024;;25;250"})
+                        Try
+                            Using Projecao As New frm_Financeiro_Projecoes, Tela As New frm_Custos_Desdobramentos
+                                Projecao.Show()
+                                Achar(Of Label)(Projecao, "lbl_Cod").Text = "7"
+                                Variaveis.frm_Chamou = Projecao.Name
+                                Tela.CreateControl()
+                                Levantar(Tela, "OnLoad", EventArgs.Empty)
+                                Tela_Teste.Chamar(Tela, "ImportarDesdobramento", Arquivo)
+                            End Using
+                        Finally
+                            IO.Directory.Delete(Pasta, True)
+                        End Try
+                    End Sub)
+            End Sub)
+        Assert.Contains(Mensagens, Function(m) m IsNot Nothing AndAlso m.Contains("localizar o centro de custo: 999"))
+    End Sub
+
 End Class
