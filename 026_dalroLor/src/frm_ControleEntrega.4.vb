@@ -256,7 +256,7 @@ Partial Public Class frm_ControleEntrega
     ''' Only entries that parse as Long reach the SQL text. Splits on ';' and ','. For example, "1;
     ''' 2,x" gives "1,2". With no valid code it returns "NULL", so IN (NULL) matches no row.
     ''' </summary>
-    Private Function ListaCodigos(texto As String) As String
+    Friend Shared Function ListaCodigos(texto As String) As String
         Dim codigos As New List(Of String)
         Dim codigo As Long
         For Each item As String In texto.Split(";"c, ","c)

@@ -463,8 +463,8 @@ Public Class frm_ControleEntregaMontagemCarga
                 Str_Filtro &= $" {If(usuario.Administrador, "", $"AND SEL_ENTREGAS.CD_FILIAL = {Codigo_Filial}")}"
             End If
             If Me.txt_Cliente.Text <> "" Then
-                ' Each ";"-separated part keeps only its digits, so a list of codes becomes an IN list.
-                Str_Filtro &= " AND SEL_ENTREGAS.CD_CLIENTE IN (" & String.Join(",", txt_Cliente.Text.Split(";"c).Select(Function(parte) New String(parte.Where(Function(caractere) Char.IsDigit(caractere)).ToArray())).Where(Function(parte) parte <> "")) & ")"
+                ' A list of codes becomes an IN list, as in the delivery control search.
+                Str_Filtro &= " AND SEL_ENTREGAS.CD_CLIENTE IN (" & frm_ControleEntrega.ListaCodigos(txt_Cliente.Text) & ")"
             End If
             ' The range needs both dates and covers whole days, from 00:00:00 on the first to
             ' 23:59:59 on the last. If either date is not valid, the main form's period is used
@@ -482,9 +482,8 @@ Public Class frm_ControleEntregaMontagemCarga
             If IsNumeric(Me.txt_Lancamento.Text) Then
                 Str_Filtro &= " AND SEL_ENTREGAS.CD_LANCAMENTO = " & txt_Lancamento.Text & " "
             End If
-            ' Codes separated by ";" or "," keep only their digits, so "1;2;5" becomes IN( 1,2,5).
-            ' Any other character is stripped out.
-            Dim filiais As String = String.Join(",", txt_Filial.Text.Split(";"c, ","c).Select(Function(parte) New String(parte.Where(Function(caractere) Char.IsDigit(caractere)).ToArray())).Where(Function(parte) parte <> ""))
+            ' Codes separated by ";" or "," become an IN list, so "1;2;5" becomes IN( 1,2,5).
+            Dim filiais As String = frm_ControleEntrega.ListaCodigos(txt_Filial.Text)
             If IsNumeric(txt_Filial.Text) Then
                 Str_Filtro &= " AND SEL_ENTREGAS.CD_FILIAL IN( " & filiais & ")"
             ElseIf txt_Filial.Text <> "" Then
