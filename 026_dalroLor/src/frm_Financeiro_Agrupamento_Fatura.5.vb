@@ -103,7 +103,8 @@ Partial Public Class frm_Financeiro_Agrupamento_Fatura
                                     "VL_MULTA = " & Replace(dgv_Titulos.Rows(Li_Loop).Cells("VL_MULTA").Value, ",", ".") & "," &
                                     "X_AGRUPAR = " & Convert.ToInt32(dgv_Titulos.Rows(Li_Loop).Cells("X_AGRUPAR").Value) &
                                     " WHERE CD_LANCAMENTO = " & dgv_Titulos.Rows(Li_Loop).Cells("CD_LANCAMENTO").Value &
-                                    " AND NR_PARCELA = " & dgv_Titulos.Rows(Li_Loop).Cells("NR_PARCELA").Value)
+                                    " AND NR_PARCELA = " & dgv_Titulos.Rows(Li_Loop).Cells("NR_PARCELA").Value &
+                                    " AND CD_USUARIO = " & Variaveis.Codigo_Usuario)
                 Next
             End If
 
@@ -228,6 +229,8 @@ Partial Public Class frm_Financeiro_Agrupamento_Fatura
             Dim ls_Total_Agrupamento As String = Format(Ds_Titulos.Tables("DBO.TMP_BOLETOS_AGRUPADOS").Compute("Sum(VL_SALDO)", ""), "Standard")
             Dim ls_Total_Juros As String = CDec(0)
             Dim ls_Total_Multa As String = CDec(0)
+            Dim ls_Juros_Anterior As String = CDec(0)
+            Dim ls_Multa_Anterior As String = CDec(0)
             Dim ls_Total_Juros_Calculado As String = CDec(0)
             Dim Ld_Total_Comissao_Parcela As Decimal = CDec(0)
 
@@ -258,6 +261,8 @@ Partial Public Class frm_Financeiro_Agrupamento_Fatura
                             'CD_SACADO
                             Ls_Valor_Total = Ds_Titulos.Tables("DBO.TMP_BOLETOS_AGRUPADOS").Compute("Sum(VL_SALDO)", "CD_SACADO = " & dgv_Titulos.Rows(Li_Loop).Cells("CD_SACADO").Value)
                             ls_Total_Juros_Calculado = Ds_Titulos.Tables("DBO.TMP_BOLETOS_AGRUPADOS").Compute("Sum(VL_SALDO_CALCULADO)", "CD_SACADO = " & dgv_Titulos.Rows(Li_Loop).Cells("CD_SACADO").Value)
+                            ls_Juros_Anterior = ls_Total_Juros
+                            ls_Multa_Anterior = ls_Total_Multa
                             ls_Total_Juros = Ds_Titulos.Tables("DBO.TMP_BOLETOS_AGRUPADOS").Compute("Sum(VL_JUROS)", "CD_SACADO = " & dgv_Titulos.Rows(Li_Loop).Cells("CD_SACADO").Value)
                             ls_Total_Multa = Ds_Titulos.Tables("DBO.TMP_BOLETOS_AGRUPADOS").Compute("Sum(VL_MULTA)", "CD_SACADO = " & dgv_Titulos.Rows(Li_Loop).Cells("CD_SACADO").Value)
                             Ld_Total_Comissao_Parcela = Ds_Titulos.Tables("DBO.TMP_BOLETOS_AGRUPADOS").Compute("Sum(VL_COMISSAO_PARCELA)", "CD_SACADO = " & dgv_Titulos.Rows(Li_Loop).Cells("CD_SACADO").Value)
@@ -272,11 +277,11 @@ Partial Public Class frm_Financeiro_Agrupamento_Fatura
                             If Ls_Cliente <> 0 Then
                                 If Ls_Cliente <> dgv_Titulos.Rows(Li_Loop).Cells("CD_SACADO").Value Then
                                     If Ls_Cd_Lancamento > 0.0 Then
-                                        If ls_Total_Juros > 0.0 Then
-                                            Ls_Juros = Ls_Juros & " Juros: " & ls_Total_Juros
+                                        If ls_Juros_Anterior > 0.0 Then
+                                            Ls_Juros = Ls_Juros & " Juros: " & ls_Juros_Anterior
                                         End If
-                                        If ls_Total_Multa > 0.0 Then
-                                            Ls_Juros = Ls_Juros & " Multa: " & ls_Total_Multa
+                                        If ls_Multa_Anterior > 0.0 Then
+                                            Ls_Juros = Ls_Juros & " Multa: " & ls_Multa_Anterior
                                         End If
                                         frm_Principal.st_Status.Text = "Aguarde... Atualizando Status de Boleto Agrupado do Título."
                                         Application.DoEvents()
@@ -371,6 +376,8 @@ Partial Public Class frm_Financeiro_Agrupamento_Fatura
                             'CD_SACADO, DT_EMISSAO
                             Ls_Valor_Total = Ds_Titulos.Tables("DBO.TMP_BOLETOS_AGRUPADOS").Compute("Sum(VL_SALDO)", "CD_SACADO = " & dgv_Titulos.Rows(Li_Loop).Cells("CD_SACADO").Value & " AND DT_EMISSAO = '" & dgv_Titulos.Rows(Li_Loop).Cells("DT_EMISSAO").Value & "'")
                             ls_Total_Juros_Calculado = Ds_Titulos.Tables("DBO.TMP_BOLETOS_AGRUPADOS").Compute("Sum(VL_SALDO_CALCULADO)", "CD_SACADO = " & dgv_Titulos.Rows(Li_Loop).Cells("CD_SACADO").Value & " AND DT_EMISSAO = '" & dgv_Titulos.Rows(Li_Loop).Cells("DT_EMISSAO").Value & "'")
+                            ls_Juros_Anterior = ls_Total_Juros
+                            ls_Multa_Anterior = ls_Total_Multa
                             ls_Total_Juros = Ds_Titulos.Tables("DBO.TMP_BOLETOS_AGRUPADOS").Compute("Sum(VL_JUROS)", "CD_SACADO = " & dgv_Titulos.Rows(Li_Loop).Cells("CD_SACADO").Value & " AND DT_EMISSAO = '" & dgv_Titulos.Rows(Li_Loop).Cells("DT_EMISSAO").Value & "'")
                             ls_Total_Multa = Ds_Titulos.Tables("DBO.TMP_BOLETOS_AGRUPADOS").Compute("Sum(VL_MULTA)", "CD_SACADO = " & dgv_Titulos.Rows(Li_Loop).Cells("CD_SACADO").Value & " AND DT_EMISSAO = '" & dgv_Titulos.Rows(Li_Loop).Cells("DT_EMISSAO").Value & "'")
                             Ld_Total_Comissao_Parcela = Ds_Titulos.Tables("DBO.TMP_BOLETOS_AGRUPADOS").Compute("Sum(VL_COMISSAO_PARCELA)", "CD_SACADO = " & dgv_Titulos.Rows(Li_Loop).Cells("CD_SACADO").Value & " AND DT_EMISSAO = '" & dgv_Titulos.Rows(Li_Loop).Cells("DT_EMISSAO").Value & "'")
@@ -385,11 +392,11 @@ Partial Public Class frm_Financeiro_Agrupamento_Fatura
                             If Ls_Cliente <> 0 Then
                                 If Ls_Cliente <> dgv_Titulos.Rows(Li_Loop).Cells("CD_SACADO").Value Or Ls_DtEmissao <> dgv_Titulos.Rows(Li_Loop).Cells("DT_EMISSAO").Value Then
                                     If Ls_Cd_Lancamento > 0.0 Then
-                                        If ls_Total_Juros > 0.0 Then
-                                            Ls_Juros = Ls_Juros & " Juros: " & ls_Total_Juros
+                                        If ls_Juros_Anterior > 0.0 Then
+                                            Ls_Juros = Ls_Juros & " Juros: " & ls_Juros_Anterior
                                         End If
-                                        If ls_Total_Multa > 0.0 Then
-                                            Ls_Juros = Ls_Juros & " Multa: " & ls_Total_Multa
+                                        If ls_Multa_Anterior > 0.0 Then
+                                            Ls_Juros = Ls_Juros & " Multa: " & ls_Multa_Anterior
                                         End If
                                         frm_Principal.st_Status.Text = "Aguarde... Atualizando Status de Boleto Agrupado do Título."
                                         Application.DoEvents()
@@ -443,7 +450,7 @@ Partial Public Class frm_Financeiro_Agrupamento_Fatura
                                     Ls_Cd_Lancamento = oRs.Fields("CD_LANCAMENTO").Value
 
                                     'GERAR REGISTROS DE PARCELAS
-                                    Funcoes.Gerar_Parcelas_CR(Ls_Cd_Lancamento, Ls_Valor_Total, ls_Total_Juros_Calculado, dgv_Titulos.Rows(Li_Loop).Cells("CD_SACADO").Value, dgv_Titulos.Rows(Li_Loop).Cells("NR_MELHOR_DIA").Value, dgv_Titulos.Rows(Li_Loop).Cells("NR_MELHOR_DIA_FORMA_PAGAMENTO").Value, X_Validar_Melhor_Forma_Pagamento, txt_DtVencimento.Text, txt_DtEmissao.Text, txt_FrPagto.Text, 0, 0, 0, Ld_Total_Comissao_Parcela)
+                                    Funcoes.Gerar_Parcelas_CR(Ls_Cd_Lancamento, Ls_Valor_Total, ls_Total_Juros_Calculado, dgv_Titulos.Rows(Li_Loop).Cells("CD_SACADO").Value, dgv_Titulos.Rows(Li_Loop).Cells("NR_MELHOR_DIA").Value, dgv_Titulos.Rows(Li_Loop).Cells("NR_MELHOR_DIA_FORMA_PAGAMENTO").Value, X_Validar_Melhor_Forma_Pagamento, txt_DtVencimento.Text, txt_DtEmissao.Text, txt_FrPagto_Boleto.Text, 0, 0, txt_Carteira_Boleto.Text, Ld_Total_Comissao_Parcela)
 
                                     'GERAR CODIGOS DOS LANCAMENTOS PARA GRAVAR NA TABELA ENCADEADORA TITULOS AGRUPADOS
                                     Ls_Cd_Lancamentos_Agrupados = Ls_Cd_Lancamentos_Agrupados & "#" & Ls_Cd_Lancamento
@@ -473,6 +480,8 @@ Partial Public Class frm_Financeiro_Agrupamento_Fatura
                             End If
                             Ls_Valor_Total = Ds_Titulos.Tables("DBO.TMP_BOLETOS_AGRUPADOS").Compute("Sum(VL_SALDO)", "CD_SACADO = " & dgv_Titulos.Rows(Li_Loop).Cells("CD_SACADO").Value & " AND CD_FORMA_PAGAMENTO = " & dgv_Titulos.Rows(Li_Loop).Cells("CD_FORMA_PAGAMENTO").Value)
                             ls_Total_Juros_Calculado = Ds_Titulos.Tables("DBO.TMP_BOLETOS_AGRUPADOS").Compute("Sum(VL_SALDO_CALCULADO)", "CD_SACADO = " & dgv_Titulos.Rows(Li_Loop).Cells("CD_SACADO").Value & " AND CD_FORMA_PAGAMENTO = " & dgv_Titulos.Rows(Li_Loop).Cells("CD_FORMA_PAGAMENTO").Value)
+                            ls_Juros_Anterior = ls_Total_Juros
+                            ls_Multa_Anterior = ls_Total_Multa
                             ls_Total_Juros = Ds_Titulos.Tables("DBO.TMP_BOLETOS_AGRUPADOS").Compute("Sum(VL_JUROS)", "CD_SACADO = " & dgv_Titulos.Rows(Li_Loop).Cells("CD_SACADO").Value & " AND CD_FORMA_PAGAMENTO = " & dgv_Titulos.Rows(Li_Loop).Cells("CD_FORMA_PAGAMENTO").Value)
                             ls_Total_Multa = Ds_Titulos.Tables("DBO.TMP_BOLETOS_AGRUPADOS").Compute("Sum(VL_MULTA)", "CD_SACADO = " & dgv_Titulos.Rows(Li_Loop).Cells("CD_SACADO").Value & " AND CD_FORMA_PAGAMENTO = " & dgv_Titulos.Rows(Li_Loop).Cells("CD_FORMA_PAGAMENTO").Value)
                             Ld_Total_Comissao_Parcela = Ds_Titulos.Tables("DBO.TMP_BOLETOS_AGRUPADOS").Compute("Sum(VL_COMISSAO_PARCELA)", "CD_SACADO = " & dgv_Titulos.Rows(Li_Loop).Cells("CD_SACADO").Value & " AND CD_FORMA_PAGAMENTO = " & dgv_Titulos.Rows(Li_Loop).Cells("CD_FORMA_PAGAMENTO").Value)
@@ -487,11 +496,11 @@ Partial Public Class frm_Financeiro_Agrupamento_Fatura
                             If Ls_Cliente <> 0 Then
                                 If Ls_Cliente <> dgv_Titulos.Rows(Li_Loop).Cells("CD_SACADO").Value Or Ls_Forma_Pagamento <> dgv_Titulos.Rows(Li_Loop).Cells("CD_FORMA_PAGAMENTO").Value Then
                                     If Ls_Cd_Lancamento > 0.0 Then
-                                        If ls_Total_Juros > 0.0 Then
-                                            Ls_Juros = Ls_Juros & " Juros: " & ls_Total_Juros
+                                        If ls_Juros_Anterior > 0.0 Then
+                                            Ls_Juros = Ls_Juros & " Juros: " & ls_Juros_Anterior
                                         End If
-                                        If ls_Total_Multa > 0.0 Then
-                                            Ls_Juros = Ls_Juros & " Multa: " & ls_Total_Multa
+                                        If ls_Multa_Anterior > 0.0 Then
+                                            Ls_Juros = Ls_Juros & " Multa: " & ls_Multa_Anterior
                                         End If
                                         frm_Principal.st_Status.Text = "Aguarde... Atualizando Status de Boleto Agrupado do Título."
                                         Application.DoEvents()
@@ -554,7 +563,7 @@ Partial Public Class frm_Financeiro_Agrupamento_Fatura
                                     Ls_Cd_Lancamento = oRs.Fields("CD_LANCAMENTO").Value
 
                                     'GERAR REGISTROS DE PARCELAS
-                                    Funcoes.Gerar_Parcelas_CR(Ls_Cd_Lancamento, Ls_Valor_Total, ls_Total_Juros_Calculado, dgv_Titulos.Rows(Li_Loop).Cells("CD_SACADO").Value, dgv_Titulos.Rows(Li_Loop).Cells("NR_MELHOR_DIA").Value, dgv_Titulos.Rows(Li_Loop).Cells("NR_MELHOR_DIA_FORMA_PAGAMENTO").Value, X_Validar_Melhor_Forma_Pagamento, txt_DtVencimento.Text, txt_DtEmissao.Text, txt_FrPagto.Text, 0, 0, 0, Ld_Total_Comissao_Parcela)
+                                    Funcoes.Gerar_Parcelas_CR(Ls_Cd_Lancamento, Ls_Valor_Total, ls_Total_Juros_Calculado, dgv_Titulos.Rows(Li_Loop).Cells("CD_SACADO").Value, dgv_Titulos.Rows(Li_Loop).Cells("NR_MELHOR_DIA").Value, dgv_Titulos.Rows(Li_Loop).Cells("NR_MELHOR_DIA_FORMA_PAGAMENTO").Value, X_Validar_Melhor_Forma_Pagamento, txt_DtVencimento.Text, txt_DtEmissao.Text, txt_FrPagto_Boleto.Text, 0, 0, txt_Carteira_Boleto.Text, Ld_Total_Comissao_Parcela)
 
                                     'GERAR CODIGOS DOS LANCAMENTOS PARA GRAVAR NA TABELA ENCADEADORA TITULOS AGRUPADOS
                                     Ls_Cd_Lancamentos_Agrupados = Ls_Cd_Lancamentos_Agrupados & "#" & Ls_Cd_Lancamento
@@ -581,6 +590,8 @@ Partial Public Class frm_Financeiro_Agrupamento_Fatura
 
                             Ls_Valor_Total = Ds_Titulos.Tables("DBO.TMP_BOLETOS_AGRUPADOS").Compute("Sum(VL_SALDO)", "CD_SACADO = " & dgv_Titulos.Rows(Li_Loop).Cells("CD_SACADO").Value & " AND DT_EMISSAO = '" & dgv_Titulos.Rows(Li_Loop).Cells("DT_EMISSAO").Value & "' AND CD_FORMA_PAGAMENTO = " & dgv_Titulos.Rows(Li_Loop).Cells("CD_FORMA_PAGAMENTO").Value)
                             ls_Total_Juros_Calculado = Ds_Titulos.Tables("DBO.TMP_BOLETOS_AGRUPADOS").Compute("Sum(VL_SALDO_CALCULADO)", "CD_SACADO = " & dgv_Titulos.Rows(Li_Loop).Cells("CD_SACADO").Value & " AND DT_EMISSAO = '" & dgv_Titulos.Rows(Li_Loop).Cells("DT_EMISSAO").Value & "' AND CD_FORMA_PAGAMENTO = " & dgv_Titulos.Rows(Li_Loop).Cells("CD_FORMA_PAGAMENTO").Value)
+                            ls_Juros_Anterior = ls_Total_Juros
+                            ls_Multa_Anterior = ls_Total_Multa
                             ls_Total_Juros = Ds_Titulos.Tables("DBO.TMP_BOLETOS_AGRUPADOS").Compute("Sum(VL_JUROS)", "CD_SACADO = " & dgv_Titulos.Rows(Li_Loop).Cells("CD_SACADO").Value & " AND DT_EMISSAO = '" & dgv_Titulos.Rows(Li_Loop).Cells("DT_EMISSAO").Value & "' AND CD_FORMA_PAGAMENTO = " & dgv_Titulos.Rows(Li_Loop).Cells("CD_FORMA_PAGAMENTO").Value)
                             ls_Total_Multa = Ds_Titulos.Tables("DBO.TMP_BOLETOS_AGRUPADOS").Compute("Sum(VL_MULTA)", "CD_SACADO = " & dgv_Titulos.Rows(Li_Loop).Cells("CD_SACADO").Value & " AND DT_EMISSAO = '" & dgv_Titulos.Rows(Li_Loop).Cells("DT_EMISSAO").Value & "' AND CD_FORMA_PAGAMENTO = " & dgv_Titulos.Rows(Li_Loop).Cells("CD_FORMA_PAGAMENTO").Value)
                             Ld_Total_Comissao_Parcela = Ds_Titulos.Tables("DBO.TMP_BOLETOS_AGRUPADOS").Compute("Sum(VL_COMISSAO_PARCELA)", "CD_SACADO = " & dgv_Titulos.Rows(Li_Loop).Cells("CD_SACADO").Value & " AND DT_EMISSAO = '" & dgv_Titulos.Rows(Li_Loop).Cells("DT_EMISSAO").Value & "' AND CD_FORMA_PAGAMENTO = " & dgv_Titulos.Rows(Li_Loop).Cells("CD_FORMA_PAGAMENTO").Value)
@@ -595,11 +606,11 @@ Partial Public Class frm_Financeiro_Agrupamento_Fatura
                             If Ls_Cliente <> 0 Then
                                 If Ls_Cliente <> dgv_Titulos.Rows(Li_Loop).Cells("CD_SACADO").Value Or Ls_DtEmissao <> dgv_Titulos.Rows(Li_Loop).Cells("DT_EMISSAO").Value Or Ls_Forma_Pagamento <> dgv_Titulos.Rows(Li_Loop).Cells("CD_FORMA_PAGAMENTO").Value Then
                                     If Ls_Cd_Lancamento > 0.0 Then
-                                        If ls_Total_Juros > 0.0 Then
-                                            Ls_Juros = Ls_Juros & " Juros: " & ls_Total_Juros
+                                        If ls_Juros_Anterior > 0.0 Then
+                                            Ls_Juros = Ls_Juros & " Juros: " & ls_Juros_Anterior
                                         End If
-                                        If ls_Total_Multa > 0.0 Then
-                                            Ls_Juros = Ls_Juros & " Multa: " & ls_Total_Multa
+                                        If ls_Multa_Anterior > 0.0 Then
+                                            Ls_Juros = Ls_Juros & " Multa: " & ls_Multa_Anterior
                                         End If
                                         frm_Principal.st_Status.Text = "Aguarde... Atualizando Status de Boleto Agrupado do Título."
                                         Application.DoEvents()
@@ -662,7 +673,7 @@ Partial Public Class frm_Financeiro_Agrupamento_Fatura
                                     Ls_Cd_Lancamento = oRs.Fields("CD_LANCAMENTO").Value
 
                                     'GERAR REGISTROS DE PARCELAS
-                                    Funcoes.Gerar_Parcelas_CR(Ls_Cd_Lancamento, Ls_Valor_Total, ls_Total_Juros_Calculado, dgv_Titulos.Rows(Li_Loop).Cells("CD_SACADO").Value, dgv_Titulos.Rows(Li_Loop).Cells("NR_MELHOR_DIA").Value, dgv_Titulos.Rows(Li_Loop).Cells("NR_MELHOR_DIA_FORMA_PAGAMENTO").Value, X_Validar_Melhor_Forma_Pagamento, txt_DtVencimento.Text, txt_DtEmissao.Text, txt_FrPagto.Text, 0, 0, 0, Ld_Total_Comissao_Parcela)
+                                    Funcoes.Gerar_Parcelas_CR(Ls_Cd_Lancamento, Ls_Valor_Total, ls_Total_Juros_Calculado, dgv_Titulos.Rows(Li_Loop).Cells("CD_SACADO").Value, dgv_Titulos.Rows(Li_Loop).Cells("NR_MELHOR_DIA").Value, dgv_Titulos.Rows(Li_Loop).Cells("NR_MELHOR_DIA_FORMA_PAGAMENTO").Value, X_Validar_Melhor_Forma_Pagamento, txt_DtVencimento.Text, txt_DtEmissao.Text, txt_FrPagto_Boleto.Text, 0, 0, txt_Carteira_Boleto.Text, Ld_Total_Comissao_Parcela)
 
                                     'GERAR CODIGOS DOS LANCAMENTOS PARA GRAVAR NA TABELA ENCADEADORA TITULOS AGRUPADOS
                                     Ls_Cd_Lancamentos_Agrupados = Ls_Cd_Lancamentos_Agrupados & "#" & Ls_Cd_Lancamento
@@ -694,6 +705,8 @@ Partial Public Class frm_Financeiro_Agrupamento_Fatura
 
                             Ls_Valor_Total = Ds_Titulos.Tables("DBO.TMP_BOLETOS_AGRUPADOS").Compute("Sum(VL_SALDO)", "CD_SACADO = " & dgv_Titulos.Rows(Li_Loop).Cells("CD_SACADO").Value & " AND DT_VENCIMENTO = '" & dgv_Titulos.Rows(Li_Loop).Cells("DT_VENCIMENTO").Value & "' AND CD_FORMA_PAGAMENTO = " & dgv_Titulos.Rows(Li_Loop).Cells("CD_FORMA_PAGAMENTO").Value)
                             ls_Total_Juros_Calculado = Ds_Titulos.Tables("DBO.TMP_BOLETOS_AGRUPADOS").Compute("Sum(VL_SALDO_CALCULADO)", "CD_SACADO = " & dgv_Titulos.Rows(Li_Loop).Cells("CD_SACADO").Value & " AND DT_VENCIMENTO = '" & dgv_Titulos.Rows(Li_Loop).Cells("DT_VENCIMENTO").Value & "' AND CD_FORMA_PAGAMENTO = " & dgv_Titulos.Rows(Li_Loop).Cells("CD_FORMA_PAGAMENTO").Value)
+                            ls_Juros_Anterior = ls_Total_Juros
+                            ls_Multa_Anterior = ls_Total_Multa
                             ls_Total_Juros = Ds_Titulos.Tables("DBO.TMP_BOLETOS_AGRUPADOS").Compute("Sum(VL_JUROS)", "CD_SACADO = " & dgv_Titulos.Rows(Li_Loop).Cells("CD_SACADO").Value & " AND DT_VENCIMENTO = '" & dgv_Titulos.Rows(Li_Loop).Cells("DT_VENCIMENTO").Value & "' AND CD_FORMA_PAGAMENTO = " & dgv_Titulos.Rows(Li_Loop).Cells("CD_FORMA_PAGAMENTO").Value)
                             ls_Total_Multa = Ds_Titulos.Tables("DBO.TMP_BOLETOS_AGRUPADOS").Compute("Sum(VL_MULTA)", "CD_SACADO = " & dgv_Titulos.Rows(Li_Loop).Cells("CD_SACADO").Value & " AND DT_VENCIMENTO = '" & dgv_Titulos.Rows(Li_Loop).Cells("DT_VENCIMENTO").Value & "' AND CD_FORMA_PAGAMENTO = " & dgv_Titulos.Rows(Li_Loop).Cells("CD_FORMA_PAGAMENTO").Value)
                             Ld_Total_Comissao_Parcela = Ds_Titulos.Tables("DBO.TMP_BOLETOS_AGRUPADOS").Compute("Sum(VL_COMISSAO_PARCELA)", "CD_SACADO = " & dgv_Titulos.Rows(Li_Loop).Cells("CD_SACADO").Value & " AND DT_VENCIMENTO = '" & dgv_Titulos.Rows(Li_Loop).Cells("DT_VENCIMENTO").Value & "' AND CD_FORMA_PAGAMENTO = " & dgv_Titulos.Rows(Li_Loop).Cells("CD_FORMA_PAGAMENTO").Value)
@@ -708,11 +721,11 @@ Partial Public Class frm_Financeiro_Agrupamento_Fatura
                             If Ls_Cliente <> 0 Then
                                 If Ls_Cliente <> dgv_Titulos.Rows(Li_Loop).Cells("CD_SACADO").Value Or Ls_DtVencimento <> dgv_Titulos.Rows(Li_Loop).Cells("DT_VENCIMENTO").Value Or Ls_Forma_Pagamento <> dgv_Titulos.Rows(Li_Loop).Cells("CD_FORMA_PAGAMENTO").Value Then
                                     If Ls_Cd_Lancamento > 0.0 Then
-                                        If ls_Total_Juros > 0.0 Then
-                                            Ls_Juros = Ls_Juros & " Juros: " & ls_Total_Juros
+                                        If ls_Juros_Anterior > 0.0 Then
+                                            Ls_Juros = Ls_Juros & " Juros: " & ls_Juros_Anterior
                                         End If
-                                        If ls_Total_Multa > 0.0 Then
-                                            Ls_Juros = Ls_Juros & " Multa: " & ls_Total_Multa
+                                        If ls_Multa_Anterior > 0.0 Then
+                                            Ls_Juros = Ls_Juros & " Multa: " & ls_Multa_Anterior
                                         End If
                                         frm_Principal.st_Status.Text = "Aguarde... Atualizando Status de Boleto Agrupado do Título."
                                         Application.DoEvents()
@@ -775,7 +788,7 @@ Partial Public Class frm_Financeiro_Agrupamento_Fatura
                                     Ls_Cd_Lancamento = oRs.Fields("CD_LANCAMENTO").Value
 
                                     'GERAR REGISTROS DE PARCELAS
-                                    Funcoes.Gerar_Parcelas_CR(Ls_Cd_Lancamento, Ls_Valor_Total, ls_Total_Juros_Calculado, dgv_Titulos.Rows(Li_Loop).Cells("CD_SACADO").Value, dgv_Titulos.Rows(Li_Loop).Cells("NR_MELHOR_DIA").Value, dgv_Titulos.Rows(Li_Loop).Cells("NR_MELHOR_DIA_FORMA_PAGAMENTO").Value, X_Validar_Melhor_Forma_Pagamento, txt_DtVencimento.Text, txt_DtEmissao.Text, txt_FrPagto.Text, 0, 0, 0, Ld_Total_Comissao_Parcela)
+                                    Funcoes.Gerar_Parcelas_CR(Ls_Cd_Lancamento, Ls_Valor_Total, ls_Total_Juros_Calculado, dgv_Titulos.Rows(Li_Loop).Cells("CD_SACADO").Value, dgv_Titulos.Rows(Li_Loop).Cells("NR_MELHOR_DIA").Value, dgv_Titulos.Rows(Li_Loop).Cells("NR_MELHOR_DIA_FORMA_PAGAMENTO").Value, X_Validar_Melhor_Forma_Pagamento, txt_DtVencimento.Text, txt_DtEmissao.Text, txt_FrPagto_Boleto.Text, 0, 0, txt_Carteira_Boleto.Text, Ld_Total_Comissao_Parcela)
 
                                     'GERAR CODIGOS DOS LANCAMENTOS PARA GRAVAR NA TABELA ENCADEADORA TITULOS AGRUPADOS
                                     Ls_Cd_Lancamentos_Agrupados = Ls_Cd_Lancamentos_Agrupados & "#" & Ls_Cd_Lancamento
@@ -968,6 +981,7 @@ Partial Public Class frm_Financeiro_Agrupamento_Fatura
                     Catch erre As Exception
                     End Try
                     Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+                    Exit Sub
                 End Try
 
                 Carrega_Grid(False, "(CD_USUARIO = " & Variaveis.Codigo_Usuario & ")")
