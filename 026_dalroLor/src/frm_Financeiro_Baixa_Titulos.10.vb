@@ -53,7 +53,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
     Try
 
       If dgv_Contas_AReceber.RowCount <= 0 Then
-        btn_Baixa_Coletiva.Checked = False
+        btn_SituacaoTitulos.Checked = False
         Exit Sub
       End If
 
