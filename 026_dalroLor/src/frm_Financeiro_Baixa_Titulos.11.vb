@@ -473,14 +473,15 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
                     ' strictly.
                     If Codigo_Usuario <> 0 Then
                         If Usa_Controle_Conta_Corrente = 0 Then
-                            ' SQL AND binds tighter than OR, so an account with
-                            ' X_EXIBIR_TODAS_FILIAIS = 1 matches here whatever its company. The
-                            ' two access-table queries below keep the company test outside the OR.
+                            ' SQL AND binds tighter than OR, so the branch test and its OR are
+                            ' grouped apart from the company test. The two access-table queries
+                            ' below keep the company test outside the OR in the same way.
                             sSql = "SELECT DS_CONTA_CORRENTE, CD_CONTA_CTB, DS_CONTA " +
                                    "FROM DBO.SEL_FINANCEIRO_CONTA_CORRENTE " +
                                    "WHERE (X_ATIVO = 1) AND " +
                                    "(CD_CONTA_CORRENTE = " & txt_Conta_Corrente.Text & ") AND " +
-                                   "(CD_FILIAL = " & Codigo_Filial & " AND CD_EMPRESA = " & Codigo_Empresa & " OR X_EXIBIR_TODAS_FILIAIS = 1)"
+                                   "(CD_FILIAL = " & Codigo_Filial & " OR X_EXIBIR_TODAS_FILIAIS = 1) AND " +
+                                   "(CD_EMPRESA = " & Codigo_Empresa & ")"
 
                         Else
                             ' A numeric group code selects the group's grants; otherwise the
