@@ -58,13 +58,13 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
                     ' Cod_Grupo_Usuario decide whether access grants are joined in.
                     If Codigo_Usuario <> 0 Then
                         If Usa_Controle_Conta_Corrente = 0 Then
-                            ' AND binds before OR in this condition, so a row with
-                            ' X_EXIBIR_TODAS_FILIAIS = 1 matches whatever its branch or company.
+                            ' A row with X_EXIBIR_TODAS_FILIAIS = 1 matches whatever its branch,
+                            ' but its company must still match.
                             ' The two access-table queries below keep the company test outside the
                             ' OR.
                             sql = "SELECT DS_CONTA_CORRENTE, CD_CONTA_CTB, DS_CONTA FROM DBO.SEL_FINANCEIRO_CONTA_CORRENTE WHERE " & _
-                                  "(X_ATIVO = 1) AND (CD_CONTA_CORRENTE = " & txt_Conta_Corrente_Baixa.Text & ") AND (CD_FILIAL = " & Codigo_Filial & " AND CD_EMPRESA = " & Codigo_Empresa & _
-                                  " OR X_EXIBIR_TODAS_FILIAIS = 1)"
+                                  "(X_ATIVO = 1) AND (CD_CONTA_CORRENTE = " & txt_Conta_Corrente_Baixa.Text & ") AND (CD_FILIAL = " & Codigo_Filial & " OR X_EXIBIR_TODAS_FILIAIS = 1) AND (CD_EMPRESA = " & Codigo_Empresa & _
+                                  ")"
                         ElseIf IsNumeric(Cod_Grupo_Usuario) Then
                             ' The account must be granted to the user's group. This query is used
                             ' when Cod_Grupo_Usuario is numeric.
