@@ -27,7 +27,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
             ' was.
             If txt_Carteira.Text = Variaveis.txt_DescCampo Then Exit Sub
 
-            If IsNumeric(txt_Carteira.Text) Then
+            If Integer.TryParse(txt_Carteira.Text, Nothing) Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Carteira."
                 ' DoEvents lets the status bar repaint with the "Aguarde" message before the query
                 ' blocks the UI thread.
@@ -47,9 +47,6 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
                 ' Funcoes.ValidarFiliaisCarteira instead. Whatever it returns must still expose a
                 ' DS_CARTEIRA column, because the Else branch below reads that field by name.
                 If (validarFiliaisCarteiraPagamento) Then
-                    ' IsNumeric accepts values that CInt cannot hold, such as "99999999999". The
-                    ' OverflowException goes to the Catch block and e.Cancel stays False, so focus
-                    ' is allowed to leave.
                     Sql = CStr(Funcoes.ValidarFiliaisCarteira(CInt(txt_Carteira.Text), False, False))
                 Else
                     Sql = "SELECT DS_CARTEIRA " &
@@ -67,9 +64,8 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
                         ' the field is emptied.
                         e.Cancel = True
                     Else
-                        ' CStr throws on a DBNull description, so a row with a null DS_CARTEIRA
-                        ' ends in the Catch block and not in the label.
-                        lbl_Carteira.Text = CStr(.Fields("DS_CARTEIRA").Value)
+                        ' A null DS_CARTEIRA shows as an empty label.
+                        lbl_Carteira.Text = Convert.ToString(.Fields("DS_CARTEIRA").Value)
                         Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Carteira, "", ErrorIconAlignment.MiddleLeft)
                     End If
                     .Close()
@@ -77,9 +73,9 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
 
                 Rst_Consulta = Nothing
             Else
-                ' Non-numeric text, including an empty field, is accepted without a lookup. Only
-                ' the description and the error marker are cleared, so a blank filter leaves the
-                ' form freely.
+                ' Text that is not a whole number, including an empty field, is accepted without a
+                ' lookup. Only the description and the error marker are cleared, so a blank filter
+                ' leaves the form freely.
                 lbl_Carteira.Text = ""
                 Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Carteira, "", ErrorIconAlignment.MiddleLeft)
             End If
@@ -120,7 +116,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
         Try
             If txt_FrPagto.Text = Variaveis.txt_DescCampo Then Exit Sub
 
-            If IsNumeric(txt_FrPagto.Text) Then
+            If Integer.TryParse(txt_FrPagto.Text, Nothing) Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Forma de Pagamento."
                 Application.DoEvents()
 
@@ -132,8 +128,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
 
                 Dim Sql As String
                 ' Same rule as for carteira: the query built by Funcoes must return
-                ' DS_FORMA_PAGAMENTO, and a code too large for CInt ends in the Catch block
-                ' without cancelling.
+                ' DS_FORMA_PAGAMENTO.
                 If (validarFiliaisCarteiraPagamento) Then
                     Sql = CStr(Funcoes.ValidarFiliaisFormaPagamento(CInt(txt_FrPagto.Text), False, False))
                 Else
@@ -152,7 +147,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
                         Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_FrPagto, "Nenhuma Registro com este Código", ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
                     Else
-                        lbl_FrPagto.Text = CStr(.Fields("DS_FORMA_PAGAMENTO").Value)
+                        lbl_FrPagto.Text = Convert.ToString(.Fields("DS_FORMA_PAGAMENTO").Value)
                         Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_FrPagto, "", ErrorIconAlignment.MiddleLeft)
                     End If
                     .Close()
@@ -222,8 +217,8 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
             ' Copies the start NSU into the end box on every validation, overwriting what was
             ' there.
             txtNumeroNSUFinal.Text = txtNumeroNSUInicial.Text
-            Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Nosso_Numero_Inicial, "", ErrorIconAlignment.MiddleLeft)
-            Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Nosso_Numero_Final, "", ErrorIconAlignment.MiddleLeft)
+            Procedures.Provider_Erro(frm_Principal.ErrorProvider, txtNumeroNSUInicial, "", ErrorIconAlignment.MiddleLeft)
+            Procedures.Provider_Erro(frm_Principal.ErrorProvider, txtNumeroNSUFinal, "", ErrorIconAlignment.MiddleLeft)
         Catch ex As Exception
             Call Procedures.Trata_Erros(ex.Message & vbCrLf & _
                                           "Natureza do Evento: " & MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
@@ -389,7 +384,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
             ' as for the other code fields.
             If txt_Convenio_Empresa.Text = Variaveis.txt_DescCampo Then Exit Sub
 
-            If IsNumeric(txt_Convenio_Empresa.Text) Then
+            If Integer.TryParse(txt_Convenio_Empresa.Text, Nothing) Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Moeda."
                 Application.DoEvents()
 
@@ -413,7 +408,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
                         ' An unknown agreement code keeps focus in txt_Convenio_Empresa.
                         e.Cancel = True
                     Else
-                        lbl_Convenio_Empresa.Text = CStr(.Fields("DS_CONVENIO").Value)
+                        lbl_Convenio_Empresa.Text = Convert.ToString(.Fields("DS_CONVENIO").Value)
                         Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Convenio_Empresa, "", ErrorIconAlignment.MiddleLeft)
                     End If
                     .Close()
@@ -465,7 +460,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
             End If
             If txt_Convenio.Text = Variaveis.txt_DescCampo Then Exit Sub
 
-            If IsNumeric(txt_Convenio.Text) Then
+            If Integer.TryParse(txt_Convenio.Text, Nothing) Then
                 Dim Rst_Consulta As New ADODB.Recordset
                 With Rst_Consulta
                     .ActiveConnection = ConexaoBd.CnBanco
@@ -486,7 +481,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
                         Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Convenio, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
                     Else
-                        lbl_Convenio.Text = CStr(.Fields("DS_CONVENIO").Value)
+                        lbl_Convenio.Text = Convert.ToString(.Fields("DS_CONVENIO").Value)
                         Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Convenio, "", ErrorIconAlignment.MiddleLeft)
                     End If
 
