@@ -157,10 +157,9 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
                         Dim lUpPag As New OleDb.OleDbCommandBuilder
                         lUpPag = Nothing
                         Ds_Contas_APagar.Tables(0).GetChanges()
-                        ' A ticked box must hold 1 to be added to the totals. DBNull takes the
-                        ' subtracting branch, and any other non-null value leaves the totals
-                        ' unchanged.
-                        If IsDBNull(dgv_Contas_APagar.Rows(e.RowIndex).Cells("X_BAIXAR_CP").Value) = False Then
+                        ' A ticked box must hold 1 to be added to the totals. DBNull and any
+                        ' other value take the subtracting branch.
+                        If IsDBNull(dgv_Contas_APagar.Rows(e.RowIndex).Cells("X_BAIXAR_CP").Value) = False AndAlso dgv_Contas_APagar.Rows(e.RowIndex).Cells("X_BAIXAR_CP").Value = 1 Then
                             If dgv_Contas_APagar.Rows(e.RowIndex).Cells("X_BAIXAR_CP").Value = 1 Then
                                 If Considera_Lancamento_Parcial_Pagar() = True Then
                                     ' The running totals live only in the label text and are
@@ -254,9 +253,10 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
                     Dim lUpRec As New OleDb.OleDbCommandBuilder
                     lUpRec = Nothing
                     Ds_Contas_AReceber.Tables(0).GetChanges()
-                    ' Any non-null value counts as ticked here, and DBNull counts as unticked. The
-                    ' payable grid instead needs the value to equal 1 before it adds.
-                    If IsDBNull(dgv_Contas_AReceber.CurrentRow.Cells("X_BAIXAR").Value) = False Then
+                    ' A non-null value that converts to True counts as ticked here, and DBNull or
+                    ' a false value counts as unticked. The payable grid instead needs the value
+                    ' to equal 1 before it adds.
+                    If IsDBNull(dgv_Contas_AReceber.CurrentRow.Cells("X_BAIXAR").Value) = False AndAlso CBool(dgv_Contas_AReceber.CurrentRow.Cells("X_BAIXAR").Value) Then
                         If Considera_Lancamento_Parcial_Receber(False) = True Then
                             lbl_VlSaldo_Selecionado.Text = CDbl(lbl_VlSaldo_Selecionado.Text) + CDbl(dgv_Contas_AReceber.CurrentRow.Cells("VL_SALDO").Value)
                             lbl_VlJuros_Selecionado.Text = CDbl(lbl_VlJuros_Selecionado.Text) + CDbl(dgv_Contas_AReceber.CurrentRow.Cells("_VL_JUROS_MENSAL").Value)
