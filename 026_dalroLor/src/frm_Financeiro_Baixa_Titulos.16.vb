@@ -735,7 +735,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
                         & "DS_OBS_BAIXA, " _
                         & "0 AS VL_MULTA, " _
                         & "0 AS VL_ACRESCIMO, " _
-                        & "0, " _
+                        & "VL_SALDO, " _
                         & "0 AS DS_NSU " _
                         & "FROM DBO.SEL_FINANCEIRO_CHEQUES_RECEBIDOS_PESQUISA " _
                         & "WHERE (" & Sql & ")"
@@ -1115,7 +1115,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
                         & "VL_DESCONTO, " _
                         & "VL_JURO, " _
                         & "CASE WHEN DATEDIFF(DAY, DT_VENCIMENTO + " & txt_NrDias_Tolerancia.Text & ", CONVERT(DATETIME,'" & Format(CDate(txt_DtBase_Juros.Text), "yyMMdd") & "', 102)) > 0 THEN CAST((((" & Replace(CDbl(txt_PrJuros_Mensal.Text / 30), ",", ".") & ") * DATEDIFF(DAY, DT_VENCIMENTO + " & txt_NrDias_Tolerancia.Text & ", CONVERT(DATETIME,'" & Format(CDate(txt_DtBase_Juros.Text), "yyMMdd") & "', 102)) * VL_SALDO) / 100) AS DECIMAL(18,2)) ELSE 0 END, " _
-                        & "CASE WHEN DATEDIFF(MONTH, DT_VENCIMENTO + " & txt_NrDias_Tolerancia.Text & ", CONVERT(DATETIME,'" & Format(CDate(txt_DtBase_Juros.Text), "yyMMdd") & "', 102)) > 0 THEN CAST((((" & Replace(CDbl(txt_PrMulta_Mensal.Text / 1), ",", ".") & ") * DATEDIFF(MONTH, DT_VENCIMENTO + " & txt_NrDias_Tolerancia.Text & ", CONVERT(DATETIME,'" & Format(CDate(txt_DtBase_Juros.Text), "yyMMdd") & "', 102)) * VL_SALDO) / 100) AS DECIMAL(18,2)) ELSE 0 END, " _
+                        & "CASE WHEN DATEDIFF(DAY, DT_VENCIMENTO + " & txt_NrDias_Tolerancia.Text & ", CONVERT(DATETIME,'" & Format(CDate(txt_DtBase_Juros.Text), "yyMMdd") & "', 102)) > 0 THEN CAST((((" & Replace(CDbl(txt_PrMulta_Mensal.Text / 1), ",", ".") & ") * 1 * VL_SALDO) / 100) AS DECIMAL(18,2)) ELSE 0 END, " _
                         & "VL_SALDO, " _
                         & " VL_SALDO, " _
                         & "NR_NUMERO_NFSE, " _
