@@ -37,7 +37,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
 
                                 If dgv_Contas_AReceber.Rows(xRegistros).Cells("VL_RECEBIDO").Value > 0 Then
 
-                                    If Not dgv_Contas_AReceber.Rows(xRegistros).Cells("_CD_ID_BAIXA").Value Is Nothing Then
+                                    If Not IsDBNull(dgv_Contas_AReceber.Rows(xRegistros).Cells("_CD_ID_BAIXA").Value) AndAlso Not dgv_Contas_AReceber.Rows(xRegistros).Cells("_CD_ID_BAIXA").Value Is Nothing Then
 
                                         If Busca_Count("TBL_FINANCEIRO_RECIBO", "CD_LANCAMENTO_CR = " & dgv_Contas_AReceber.Rows(xRegistros).Cells("_CD_LANCAMENTO").Value & " AND NR_PARCELA = " & dgv_Contas_AReceber.Rows(xRegistros).Cells("NR_PARCELA").Value & " AND CD_ITEM = " & dgv_Contas_AReceber.Rows(xRegistros).Cells("_CD_ITEM").Value & "AND CD_ID_BAIXA = " & dgv_Contas_AReceber.Rows(xRegistros).Cells("_CD_ID_BAIXA").Value) <= 0 Then
 
@@ -74,7 +74,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
 
                                         End If
                                     Else
-                                        If Busca_Count("TBL_FINANCEIRO_RECIBO", "CD_LANCAMENTO_CR = " & dgv_Contas_AReceber.Rows(xRegistros).Cells("_CD_LANCAMENTO").Value & " AND NR_PARCELA = " & dgv_Contas_AReceber.Rows(xRegistros).Cells("NR_PARCELA").Value) <= 0 Then
+                                        If Busca_Count("TBL_FINANCEIRO_RECIBO", "CD_LANCAMENTO_CR = " & dgv_Contas_AReceber.Rows(xRegistros).Cells("_CD_LANCAMENTO").Value & " AND NR_PARCELA = " & dgv_Contas_AReceber.Rows(xRegistros).Cells("NR_PARCELA").Value & " AND CD_ITEM = " & dgv_Contas_AReceber.Rows(xRegistros).Cells("_CD_ITEM").Value) <= 0 Then
 
                                             xJuros = dgv_Contas_AReceber.Rows(xRegistros).Cells("VL_JURO").Value
                                             xMulta = dgv_Contas_AReceber.Rows(xRegistros).Cells("VL_MULTA_REC").Value
@@ -112,7 +112,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
                                     frm_Principal.st_Status.Text = "Aguarde... Montando Filtros."
                                     Application.DoEvents()
 
-                                    If Not dgv_Contas_AReceber.Rows(xRegistros).Cells("_CD_ID_BAIXA").Value Is Nothing Then
+                                    If Not IsDBNull(dgv_Contas_AReceber.Rows(xRegistros).Cells("_CD_ID_BAIXA").Value) AndAlso Not dgv_Contas_AReceber.Rows(xRegistros).Cells("_CD_ID_BAIXA").Value Is Nothing Then
 
                                         If Ds_Formula_Relatorio = "" Then
 
@@ -145,7 +145,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
 
                             If dgv_Contas_APagar.Rows(xRegistros).Cells("X_BAIXAR_CP").Value = 1 AndAlso dgv_Contas_APagar.Rows(xRegistros).Cells("VL_PAGAMENTO_CP").Value > 0 Then
 
-                                If Not dgv_Contas_APagar.Rows(xRegistros).Cells("_CD_ID_BAIXA_CP").Value Is Nothing Then
+                                If Not IsDBNull(dgv_Contas_APagar.Rows(xRegistros).Cells("_CD_ID_BAIXA_CP").Value) AndAlso Not dgv_Contas_APagar.Rows(xRegistros).Cells("_CD_ID_BAIXA_CP").Value Is Nothing Then
 
                                     If Busca_Count("TBL_FINANCEIRO_RECIBO", "CD_LANCAMENTO_CP = " & dgv_Contas_APagar.Rows(xRegistros).Cells("_CD_LANCAMENTO_CP").Value & " AND NR_PARCELA = " & dgv_Contas_APagar.Rows(xRegistros).Cells("NR_PARCELA_CP").Value & " AND CD_ID_BAIXA = " & dgv_Contas_APagar.Rows(xRegistros).Cells("_CD_ID_BAIXA_CP").Value) <= 0 Then
 
@@ -220,7 +220,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
                                 frm_Principal.st_Status.Text = "Aguarde... Montando Filtros."
                                 Application.DoEvents()
 
-                                If Not dgv_Contas_APagar.Rows(xRegistros).Cells("_CD_ID_BAIXA_CP").Value Is Nothing Then
+                                If Not IsDBNull(dgv_Contas_APagar.Rows(xRegistros).Cells("_CD_ID_BAIXA_CP").Value) AndAlso Not dgv_Contas_APagar.Rows(xRegistros).Cells("_CD_ID_BAIXA_CP").Value Is Nothing Then
 
                                     If Ds_Formula_Relatorio = "" Then
 
