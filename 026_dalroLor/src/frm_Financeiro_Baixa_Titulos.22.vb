@@ -3,6 +3,8 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
 
     Private Sub Gerar_Baixa_Adiantamento()
 
+        Dim Rs_Adiantamento As ADODB.Recordset = Nothing
+
         Try
 
             If X_Permitir_Baixar_Adto = True Then
@@ -13,7 +15,6 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
                 Dim Vl_Baixar_Adiantamento As String
                 Dim Vl_Baixa_Nota As String
                 Dim Cd_Conta_Adto As String
-                Dim Rs_Adiantamento As ADODB.Recordset
                 Dim SQL As String
                 Dim Cd_Cliente_Temp As String
                 Dim Cd_Conta_Contabil_Adiantamento As String
@@ -62,13 +63,15 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
 
                                         If Not Cd_Cliente_Temp = Convert.ToString(dgv_Contas_AReceber.Rows(Linha).Cells("CD_CLIENTE").Value) Then
 
+                                            Vl_Adiantamento_Saida = 0
+                                            Vl_Adiantamento_Entrada = 0
                                             frm_Principal.st_Status.Text = "Aguarde... Buscando Dados Adiantamentos - Saída."
                                             System.Windows.Forms.Application.DoEvents()
 
                                             If .State = ADODB.ObjectStateEnum.adStateOpen Then
                                                 .Close()
                                             End If
-                                            If X_Exibir_Adiantamentos_Todas_Filiais = True Then
+                                            If X_Exibir_Adiantamentos_Todas_Filiais = False Then
                                                 SQL = "SELECT ISNULL(SUM(VL_SAIDA),0) AS VL_SAIDA, " & 'SOMA DO VALOR DE SAÍDA
                                                       "CD_CONTA_CORRENTE_SAIDA " &
                                                       "FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS " &
@@ -103,7 +106,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
                                             If .State = ADODB.ObjectStateEnum.adStateOpen Then
                                                 .Close()
                                             End If
-                                            If X_Exibir_Adiantamentos_Todas_Filiais = True Then
+                                            If X_Exibir_Adiantamentos_Todas_Filiais = False Then
                                                 SQL = "SELECT ISNULL(SUM(VL_ENTRADA),0) AS VL_ENTRADA, " & 'SOMA DO VALOR DE ENTRADA
                                                       "CD_CONTA_CORRENTE_SAIDA " &
                                                       "FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS " &
@@ -239,6 +242,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
                                                         End If
 
                                                         Vl_Baixa_Nota = CDbl(Vl_Baixa_Nota) - CDbl(Vl_Baixar_Adiantamento)
+                                                        Vl_Saldo_Adiantamento = CDbl(Vl_Saldo_Adiantamento) - CDbl(Vl_Baixar_Adiantamento)
 
                                                     End If
 
@@ -266,6 +270,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
             End If
 
         Catch Ex As System.Exception
+            Fechar_Recordset(Rs_Adiantamento)
             Trata_Erros(Ex.Message & vbNewLine &
                                 "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
