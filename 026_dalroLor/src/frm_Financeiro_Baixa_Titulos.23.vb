@@ -12,6 +12,8 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
 
     Private Sub Baixar_Multiplos_Titulos(X_Pefin As Boolean)
 
+        Dim RsArquivo As New ADODB.Recordset
+
         Try
 
             '   VERIFICA SE O USUÁRIO TENTOU BAIXAR POR MÚLTIPLOS TÍTULOS EM UM PROCESSO GERADO POR OPÇÃO DE MENU...
@@ -37,7 +39,6 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
             CnArquivos.Execute(SQL)
 
             '   BAIXA AS CONTAS A PAGAR MARCADAS PARA BAIXAR
-            Dim RsArquivo As New ADODB.Recordset
             RsArquivo.ActiveConnection = CnBanco
             RsArquivo.CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
@@ -297,6 +298,8 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
 
         Catch ex As Exception
             Trata_Erros(ex.Message & Chr(13) & Chr(10) & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
+        Finally
+            Fechar_Recordset(RsArquivo)
         End Try
 
     End Sub
@@ -306,6 +309,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
     ''' an error icon only and does not stop the settlement.
     ''' </summary>
     Private Sub Verifica_Conta_CTB_Conta_Corrente()
+        Dim Registros As New ADODB.Recordset
         Try
             ' Only a numeric code is placed into the query; anything else returns without
             ' touching the status bar.
@@ -314,7 +318,6 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Conta Contábil da Conta Corrente."
             Application.DoEvents()
 
-            Dim Registros As New ADODB.Recordset
             Dim sql As String = ""
 
             With Registros
@@ -362,7 +365,9 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
             ' The status returns to "Pronto." only on the success path.
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
-            Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Corrente, "Código da Conta Corrente de Saída é Obrigatório.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
+            Trata_Erros(ex.Message & Chr(13) & Chr(10) & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
+        Finally
+            Fechar_Recordset(Registros)
         End Try
     End Sub
 
