@@ -39,6 +39,8 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
                             sbSQL.Append($"NR_CPFCNPJ = '{Replace(Formata_RegistroInternacional(documentoEntidade), "'", "''")}' OR ")
                             sbSQL.Append($"NR_CPFCNPJ = '{Replace(documentoEntidade, "'", "''")}'")
                         End If
+                    Else
+                        sbSQL.Append("1 = 0")
                     End If
 
                     ' CInt throws if the code is above Int32.MaxValue. The handler then makes the
@@ -50,7 +52,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
                     ElseIf X_Usa_Conta_CTB Then
                         ' Matches on only the first 10 characters of the entity's NR_CPFCNPJ.
                         ' Single quotes are doubled so the value stays a valid SQL literal.
-                        strsql = $"SELECT CD_CONTA, DS_CONTA FROM DBO.TBL_CONTABIL_PLANO_CONTAS WHERE (NR_CPFCNPJ Like '% {Replace(Mid(Busca_Campo_Tabela(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, "NR_CPFCNPJ", "TBL_ENTIDADES", "(CD_ENTIDADE = " & Cd_Entidade & ")", "", ""), 1, 10), "'", "''")} %') AND (X_ATRIBUTO = {If(tab_Titulos.SelectedTab.Text = "Contas a Receber", 1, 2)}) AND (CD_EMPRESA = " & Codigo_Empresa & ")"
+                        strsql = $"SELECT CD_CONTA, DS_CONTA FROM DBO.TBL_CONTABIL_PLANO_CONTAS WHERE (NR_CPFCNPJ Like '%{Replace(Mid(Busca_Campo_Tabela(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, "NR_CPFCNPJ", "TBL_ENTIDADES", "(CD_ENTIDADE = " & Cd_Entidade & ")", "", ""), 1, 10), "'", "''")}%') AND (X_ATRIBUTO = {If(tab_Titulos.SelectedTab.Text = "Contas a Receber", 1, 2)}) AND (CD_EMPRESA = " & Codigo_Empresa & ")"
                     Else
                         strsql = $"SELECT CD_CONTA, DS_CONTA FROM DBO.TBL_CONTABIL_PLANO_CONTAS WHERE (NR_CPFCNPJ = '{Replace(Busca_Campo_Tabela(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, "NR_CPFCNPJ", "TBL_ENTIDADES", "(CD_ENTIDADE = " & Cd_Entidade & ")", "", ""), "'", "''")}') AND (X_ATRIBUTO = {If(tab_Titulos.SelectedTab.Text = "Contas a Receber", 1, 2)}) AND (CD_EMPRESA = " & Codigo_Empresa & ")"
                     End If
@@ -60,7 +62,9 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
 
                     ' Only the first matching row is used.
                     If .RecordCount > 0 Then
-                        Return rst_qry.Fields("CD_CONTA").Value
+                        Busca_Conta_Contabil = rst_qry.Fields("CD_CONTA").Value
+                        .Close()
+                        rst_qry = Nothing
                     Else
                         .Close()
                         rst_qry = Nothing
@@ -78,9 +82,9 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
                     If .RecordCount > 0 Then
                         Select Case tab_Titulos.SelectedTab.Text
                             Case "Contas a Receber"
-                                Return rst_qry.Fields("CD_CONTA_CTB_CLI").Value
+                                Busca_Conta_Contabil = rst_qry.Fields("CD_CONTA_CTB_CLI").Value
                             Case "Contas a Pagar"
-                                Return rst_qry.Fields("CD_CONTA_CTB_FOR").Value
+                                Busca_Conta_Contabil = rst_qry.Fields("CD_CONTA_CTB_FOR").Value
                         End Select
                     End If
                     .Close()
