@@ -15,7 +15,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
             ' Text equal to the placeholder is treated as empty, so the default label stays and no
             ' lookup runs.
             If txtCarteiraParcela.Text = Variaveis.txt_DescCampo Then Exit Sub
-            If IsNumeric(txtCarteiraParcela.Text) Then
+            If Integer.TryParse(txtCarteiraParcela.Text, Nothing) Then
 
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Carteira."
                 ' Lets the status text repaint before the query blocks the UI thread.
@@ -52,8 +52,8 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
                 rs.Close()
                 rs = Nothing
             Else
-                ' Non-numeric text clears the label and the error without querying, so validation
-                ' passes.
+                ' Text that is not a whole number (a list, a decimal comma) clears the label and the
+                ' error without querying, so validation passes.
                 lblCarteiraParcela.Text = ""
                 Provider_Erro(frm_Principal.ErrorProvider, txtCarteiraParcela, "", ErrorIconAlignment.MiddleLeft)
             End If
