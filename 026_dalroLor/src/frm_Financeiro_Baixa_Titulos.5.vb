@@ -144,11 +144,11 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
             If Trava_Alerta = True Then
                 Select Case tab_Titulos.SelectedTab.Text
                     Case Is = "Contas a Receber"
-                        If MsgBox("Existem Títulos com Data de Recebimento Anterior a Data de Emissão!" & vbNewLine & "Confirma Baixa dos Títulos?" & vbNewLine & vbNewLine & "Total Selecionado: " & Format(CDbl(Valor_Total_Baixado), "Standard"), vbYesNo + vbQuestion + vbCritical, My.Application.Info.Title) = vbNo Then
+                        If MsgBox("Existem Títulos com Data de Recebimento Anterior a Data de Emissão!" & vbNewLine & "Confirma Baixa dos Títulos?" & vbNewLine & vbNewLine & "Total Selecionado: " & Format(CDbl(Valor_Total_Baixado), "Standard"), vbYesNo + vbCritical, My.Application.Info.Title) = vbNo Then
                             Exit Sub
                         End If
                     Case Is = "Contas a Pagar"
-                        If MsgBox("Existem Títulos com Data de Pagamento Anterior a Data de Emissão!" & vbNewLine & "Confirma Baixa dos Títulos?" & vbNewLine & vbNewLine & "Total Selecionado: " & Format(CDbl(Valor_Total_Baixado), "Standard"), vbYesNo + vbQuestion + vbCritical, My.Application.Info.Title) = vbNo Then
+                        If MsgBox("Existem Títulos com Data de Pagamento Anterior a Data de Emissão!" & vbNewLine & "Confirma Baixa dos Títulos?" & vbNewLine & vbNewLine & "Total Selecionado: " & Format(CDbl(Valor_Total_Baixado), "Standard"), vbYesNo + vbCritical, My.Application.Info.Title) = vbNo Then
                             Exit Sub
                         End If
                 End Select
@@ -203,7 +203,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
 
                     For i = 0 To dgv_Contas_AReceber.RowCount - 1
 
-                        If dgv_Contas_AReceber.Rows(i).Cells("X_BAIXAR").Value = 1 And dgv_Contas_AReceber.Rows(i).Cells("_X_CHEQUE").Value = 0 Then
+                        If Not IsDBNull(dgv_Contas_AReceber.Rows(i).Cells("X_BAIXAR").Value) AndAlso (dgv_Contas_AReceber.Rows(i).Cells("X_BAIXAR").Value = 1 And dgv_Contas_AReceber.Rows(i).Cells("_X_CHEQUE").Value = 0) Then
 
                             frm_Principal.st_Status.Text = "Aguarde... Iniciando Gravação."
                             Application.DoEvents()
@@ -242,7 +242,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
                                     End If
                                     .Fields("NR_PARCELA").Value = dgv_Contas_AReceber.Rows(i).Cells("NR_PARCELA").Value
                                     .Fields("VL_PAGAMENTO").Value = dgv_Contas_AReceber.Rows(i).Cells("VL_SALDO").Value
-                                    .Fields("VL_JURO").Value = dgv_Contas_AReceber.Rows(i).Cells("_VL_JUROS_MENSAL").Value + dgv_Contas_AReceber.Rows(i).Cells("VL_MULTA_MENSAL").Value
+                                    .Fields("VL_JURO").Value = If(IsNumeric(dgv_Contas_AReceber.Rows(i).Cells("_VL_JUROS_MENSAL").Value), CDbl(dgv_Contas_AReceber.Rows(i).Cells("_VL_JUROS_MENSAL").Value), 0) + If(IsNumeric(dgv_Contas_AReceber.Rows(i).Cells("VL_MULTA_MENSAL").Value), CDbl(dgv_Contas_AReceber.Rows(i).Cells("VL_MULTA_MENSAL").Value), 0)
 
                                     If IsNumeric(txt_NrCheque.Text) Then
                                         .Fields("NR_CHEQUE").Value = txt_NrCheque.Text
@@ -283,7 +283,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
                                         Centro_Custo.DT_VENCIMENTO = dgv_Contas_AReceber.Rows(i).Cells("DT_VENCIMENTO").Value
                                         Centro_Custo.NR_PARCELA = dgv_Contas_AReceber.Rows(i).Cells("NR_PARCELA").Value
                                         Centro_Custo.NR_PARCELAS = dgv_Contas_AReceber.Rows(i).Cells("NR_PARCELAS").Value
-                                        Centro_Custo.VL_BAIXA = dgv_Contas_AReceber.Rows(i).Cells("VL_SALDO").Value + dgv_Contas_AReceber.Rows(i).Cells("_VL_JUROS_MENSAL").Value + dgv_Contas_AReceber.Rows(i).Cells("VL_MULTA_MENSAL").Value
+                                        Centro_Custo.VL_BAIXA = dgv_Contas_AReceber.Rows(i).Cells("VL_SALDO").Value + If(IsNumeric(dgv_Contas_AReceber.Rows(i).Cells("_VL_JUROS_MENSAL").Value), CDbl(dgv_Contas_AReceber.Rows(i).Cells("_VL_JUROS_MENSAL").Value), 0) + If(IsNumeric(dgv_Contas_AReceber.Rows(i).Cells("VL_MULTA_MENSAL").Value), CDbl(dgv_Contas_AReceber.Rows(i).Cells("VL_MULTA_MENSAL").Value), 0)
                                         Centro_Custo.VL_PARCELA = dgv_Contas_AReceber.Rows(i).Cells("VL_PARCELA").Value
                                         Desdobra_Centro_Custo_Baixa(Centro_Custo)
                                     End If
@@ -292,6 +292,8 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
                             End With
                         End If
                     Next
+
+                    If Tabela.State = 1 Then Tabela.Close()
 
                     '# Encerra Animação de Processamento.
                     Loading_Fim(False)
@@ -393,6 +395,8 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
                         End If
 
                     Next
+
+                    If Tabela.State = 1 Then Tabela.Close()
 
                     '# Encerra Animação de Processamento.
                     Loading_Fim(False)
