@@ -196,6 +196,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
                                                           "CHEQUE NÚMERO: " & dgv_Contas_AReceber.Rows(X).Cells("NR_DOCUMENTO").Value & " VALOR: " & dgv_Contas_AReceber.Rows(X).Cells("VL_PARCELA").Value & vbNewLine &
                                                           vbNewLine &
                                                           "DESEJA BAIXAR O REGISTRO?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.No Then
+                                                    If .State = 1 Then .Close()
                                                     Type_Cast(Me)
                                                     txt_Filial.Focus()
                                                     Exit Sub
@@ -205,6 +206,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
                                     End If
                                 End If
                             Next
+                            If objResultado.State = 1 Then objResultado.Close()
 
                             ' The authorization check looks only at the current row, not at every
                             ' marked row.
