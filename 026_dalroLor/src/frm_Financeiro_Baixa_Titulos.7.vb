@@ -169,6 +169,8 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
 
                                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Name, 0, Tb_Email, sql)
 
+                                Try
+
 
                                 If .RecordCount > 0 Then
 
@@ -225,7 +227,9 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
                                     ListaDeEmail.Add(New Email(email))
                                 End If
 
-                                .Close()
+                                Finally
+                                    If .State = ObjectStateEnum.adStateOpen Then .Close()
+                                End Try
                             End With
 
                         End If
