@@ -7,6 +7,8 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
     Private Sub btn_GeraCP_Agrupado_Click (ByVal sender As System.Object, ByVal e As System.EventArgs) _
         Handles btn_GeraCP_Agrupado.Click
 
+        Dim Jn_Geral As ADODB.Recordset = Nothing
+
         Try
 
             ' Only the "Contas a Pagar" tab is handled. The same test guards each later stage.
@@ -63,7 +65,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
                                 ' balance, ending with ";".
                                 _Documentos = _Documentos & dgv_Contas_APagar.Rows(I).Cells("NR_DOCUMENTO_CP").Value & "/" &
                                 dgv_Contas_APagar.Rows(I).Cells("NR_PARCELA_CP").Value &
-                                (String.Format(" R$ {0}", Convert.ToDecimal(_Valor).ToString("C", New CultureInfo("pt-BR")))) & ";"
+                                (String.Format(" {0}", Convert.ToDecimal(_Valor).ToString("C", New CultureInfo("pt-BR")))) & ";"
 
                             End If
 
@@ -155,7 +157,6 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
 
             _Codigo_Lancamento_Gerado = 0
 
-            Dim Jn_Geral As ADODB.Recordset
             Dim Query_SQL As String
 
             Select Case tab_Titulos.SelectedTab.Text
@@ -324,6 +325,16 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
             End Try
             Trata_Erros(ex.Message & vbCrLf & _
                             "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            Try
+                If Jn_Geral IsNot Nothing AndAlso Jn_Geral.State = 1 Then
+                    If Jn_Geral.EditMode <> EditModeEnum.adEditNone Then
+                        Jn_Geral.CancelUpdate()
+                    End If
+                    Jn_Geral.Close()
+                End If
+            Catch
+            End Try
         End Try
 
     End Sub
