@@ -29,6 +29,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
     ''' receivable title, then deletes the originals. All writes run inside one transaction.
     ''' </summary>
     Private Sub btn_GeraCR_Agrupado_Click(sender As Object, e As EventArgs) Handles btn_GeraCR_Agrupado.Click
+        Dim Rs As ADODB.Recordset = Nothing
         Try
             ' The permission check comes first, so a user without the right never reaches the
             ' selection or the dialog.
@@ -88,7 +89,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
                                 VB_Historico = VB_Historico & dgv_Contas_AReceber.Rows(i).Cells("NR_DOCUMENTO").Value _
                                     & "/" _
                                     & dgv_Contas_AReceber.Rows(i).Cells("NR_PARCELA").Value _
-                                    & String.Format(" R$ {0}", TotalAux.ToString("C", New CultureInfo("pt-BR"))) _
+                                    & String.Format(" {0}", TotalAux.ToString("C", New CultureInfo("pt-BR"))) _
                                     & ";"
                             End If
                         End If
@@ -152,7 +153,6 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
             End If
             CD_Lancamento = 0
             Dim SQL As String
-            Dim Rs As ADODB.Recordset
             Select Case tab_Titulos.SelectedTab.Text
                 Case "Contas a Receber"
                     If dgv_Contas_AReceber.RowCount <= 0 Then
@@ -256,6 +256,13 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
             Catch ex2 As Exception
             End Try
             Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            Try
+                If Rs IsNot Nothing AndAlso Rs.State = 1 Then
+                    Rs.Close()
+                End If
+            Catch ex3 As Exception
+            End Try
         End Try
     End Sub
     Private Sub btn_Imprimir_Espelho_Click(sender As Object, e As EventArgs) Handles btn_Imprimir_Espelho.Click
