@@ -173,7 +173,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa
                                 .CursorLocation = CursorLocationEnum.adUseClient
                             End With
 
-                            If Variaveis.X_Exibir_Adiantamentos_Todas_Filiais Then
+                            If Not Variaveis.X_Exibir_Adiantamentos_Todas_Filiais Then
                                 SQL = "SELECT ISNULL(SUM(VL_SAIDA),0) AS VL_SAIDA, CD_CONTA_CORRENTE_SAIDA FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS WHERE (CD_EMPRESA = " & Codigo_Empresa & ") AND (CD_FILIAL = " & Variaveis.Codigo_Filial & ") GROUP BY CD_CONTA_CORRENTE_SAIDA, CD_ENTIDADE, X_ADTO_CLIENTE " &
          "HAVING CD_ENTIDADE = " & ed_Entidade.Text & " AND X_ADTO_CLIENTE = 1 "
                             Else
@@ -186,7 +186,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa
                             If TbAdtos.RecordCount > 0 Then Vl_Saida_Adto = TbAdtos.Fields("VL_SAIDA").Value
 
                             If TbAdtos.State = 1 Then TbAdtos.Close()
-                            If Variaveis.X_Exibir_Adiantamentos_Todas_Filiais Then
+                            If Not Variaveis.X_Exibir_Adiantamentos_Todas_Filiais Then
                                 SQL = "SELECT ISNULL(SUM(VL_ENTRADA),0) AS VL_ENTRADA, CD_CONTA_CORRENTE_SAIDA FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS WHERE (CD_EMPRESA = " & Codigo_Empresa & ") AND (CD_FILIAL = " & Variaveis.Codigo_Filial & ") GROUP BY CD_CONTA_CORRENTE_SAIDA, CD_ENTIDADE, X_ADTO_CLIENTE " &
          "HAVING CD_ENTIDADE = " & ed_Entidade.Text & " AND X_ADTO_CLIENTE = 1"
                             Else
@@ -331,7 +331,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa
                                     .CursorLocation = CursorLocationEnum.adUseClient
                                 End With
 
-                                If Variaveis.X_Exibir_Adiantamentos_Todas_Filiais Then
+                                If Not Variaveis.X_Exibir_Adiantamentos_Todas_Filiais Then
                                     SQL = "SELECT ISNULL(SUM(VL_SAIDA),0) AS VL_SAIDA, CD_CONTA_CORRENTE_ENTRADA FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS WHERE (CD_EMPRESA = " & Codigo_Empresa & ") AND (CD_FILIAL = " & Variaveis.Codigo_Filial & ") GROUP BY CD_CONTA_CORRENTE_ENTRADA, CD_ENTIDADE, X_ADTO_FORNECEDOR " &
              "HAVING CD_ENTIDADE = " & ed_Entidade.Text & " AND X_ADTO_FORNECEDOR = 1 "
                                 Else
@@ -344,7 +344,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa
                                 If TbAdtos.RecordCount > 0 Then Vl_Saida_Adto = TbAdtos.Fields("VL_SAIDA").Value
 
                                 If TbAdtos.State = 1 Then TbAdtos.Close()
-                                If Variaveis.X_Exibir_Adiantamentos_Todas_Filiais Then
+                                If Not Variaveis.X_Exibir_Adiantamentos_Todas_Filiais Then
                                     SQL = "SELECT ISNULL(SUM(VL_ENTRADA),0) AS VL_ENTRADA, CD_CONTA_CORRENTE_ENTRADA FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS WHERE (CD_EMPRESA = " & Codigo_Empresa & ") AND (CD_FILIAL = " & Variaveis.Codigo_Filial & ") GROUP BY CD_CONTA_CORRENTE_ENTRADA, CD_ENTIDADE, X_ADTO_FORNECEDOR " &
             "HAVING CD_ENTIDADE = " & ed_Entidade.Text & " AND X_ADTO_FORNECEDOR = 1"
                                 Else
