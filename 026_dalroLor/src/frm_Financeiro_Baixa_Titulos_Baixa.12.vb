@@ -32,6 +32,8 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa
                         End If
                         '--------------------------------------------------------------------------------
 
+                        txt_VlJuros.Text = 0
+
                         If frm_Financeiro_Baixa_Titulos.dgv_Contas_AReceber.Columns("_VL_JUROS_MENSAL").Visible = True Then
                             ' The string and the Double are added as numbers, and the sum is
                             ' written back as text.
@@ -87,7 +89,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa
                     If Percentual > 0 Then txt_VlJuros.Text *= (Percentual / 100)
                 End If
 
-                If txt_VlCotacao.Text = "" Or txt_VlCotacao.Text = 0 Then
+                If txt_VlCotacao.Text = "" OrElse txt_VlCotacao.Text = 0 Then
                     lbl_Info_Cotacao.Text = ""
                     lbl_Info_Cotacao.Visible = False
                 Else
@@ -230,8 +232,8 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa
     End Sub
 
     Private Sub txt_Moeda_Validating(sender As Object, e As CancelEventArgs) Handles txt_Moeda.Validating
+        Dim Ado As Recordset = Nothing
         Try
-            Dim Ado As Recordset
 
             Dim sSql As String
 
@@ -340,6 +342,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa
             End If
 
         Catch Ex As System.Exception
+            Fechar_Recordset(Ado)
             Call Trata_Erros(Ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 
         End Try
