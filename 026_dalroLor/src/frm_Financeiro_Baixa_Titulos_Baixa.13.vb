@@ -138,7 +138,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa
                                     Replace(CStr(dgv_Detalhamento.Rows(intCont).Cells("VL_PAGAMENTO").Value), ",", ".") & ", " &
                                     Replace(CStr(dgv_Detalhamento.Rows(intCont).Cells("VL_JURO").Value), ",", ".") & ", " &
                                     Replace(CStr(dgv_Detalhamento.Rows(intCont).Cells("VL_MULTA").Value), ",", ".") & ", " &
-                                    Replace(CStr(CDbl(dgv_Detalhamento.Rows(intCont).Cells("VL_PAGAMENTO").Value) + CDbl(dgv_Detalhamento.Rows(intCont).Cells("VL_JURO").Value) + CDbl(dgv_Detalhamento.Rows(intCont).Cells("VL_MULTA").Value) - CDbl(dgv_Detalhamento.Rows(intCont).Cells("VL_DESCONTO").Value)), ",", ".") & ", " &
+                                    Replace(CStr(CDbl(dgv_Detalhamento.Rows(intCont).Cells("VL_PAGAMENTO").Value) + CDbl(dgv_Detalhamento.Rows(intCont).Cells("VL_JURO").Value) + CDbl(dgv_Detalhamento.Rows(intCont).Cells("VL_MULTA").Value) - CDbl(dgv_Detalhamento.Rows(intCont).Cells("VL_DESCONTO").Value) + CDec(txt_VlOutros_Acrescimos.Text) - CDec(txt_VlOutras_Deducoes.Text)), ",", ".") & ", " &
                                     Replace(CStr(dgv_Detalhamento.Rows(intCont).Cells("VL_DESCONTO").Value), ",", ".") & ", " &
                                     Replace(CStr(dgv_Detalhamento.Rows(intCont).Cells("VL_SALDO").Value), ",", ".") & ", " &
                                     Valor_Numerico(ed_Documento.Text) & ", " &
