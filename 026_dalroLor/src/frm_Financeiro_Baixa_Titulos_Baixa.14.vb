@@ -129,7 +129,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa
                 ' does not hold a number after the search, it is cleared together with its label.
                 If txt_Conta_Contabil_OutrosAcrescimos.Text <> "" Then
 
-                    frm_Nome = Me.Name
+                    frm_Nome = Me.Name & "_Outros_Acrescimos"
 
                     Centra_Pesquisa(frm_PesqContabil_Plano_Contas, "", False, False)
 
@@ -252,7 +252,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa
 
                 If txt_Conta_Contabil_OutrasDeducoes.Text <> "" Then
 
-                    frm_Nome = Me.Name
+                    frm_Nome = Me.Name & "_Outras_Deducoes"
 
                     Centra_Pesquisa(frm_PesqContabil_Plano_Contas, "", False, False)
 
