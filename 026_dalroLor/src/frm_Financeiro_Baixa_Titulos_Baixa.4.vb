@@ -34,7 +34,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa
                         If TbPermissoes.Fields("X_INCLUIR").Value = True Then
                             Call Habilita_Campo(1, Me)
                             btn_Salvar.Enabled = True
-                            btn_Excluir.Enabled = True
+                            btn_Excluir.Enabled = (TbPermissoes.Fields("X_EXCLUIR").Value = True)
                         Else
                             Call Habilita_Campo(2, Me)
                             btn_Salvar.Enabled = False
