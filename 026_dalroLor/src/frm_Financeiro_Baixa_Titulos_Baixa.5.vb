@@ -131,7 +131,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa
                 Sql = "SELECT CD_CONTA, DS_CONTA FROM DBO.SEL_CONTABIL_PLANO_CONTAS WHERE " &
                       "(CD_CONTA > 0) AND " &
                       " (X_ATRIBUTO = 2) AND " &
-                      "(CD_ENTIDADE = " & CLng(ed_Entidade.Text) & " OR NR_CPFCNPJ Like '%" & Replace(Mid(documento, 1, 10), "'", "''") & "%') AND " &
+                      "(CD_ENTIDADE = " & CLng(ed_Entidade.Text) & If(Trim(documento) = "", "", " OR NR_CPFCNPJ Like '%" & Replace(Mid(documento, 1, 10), "'", "''") & "%'") & ") AND " &
                       "(CD_EMPRESA = " & Codigo_Empresa & ") " &
                       "ORDER BY CD_CONTA"
 
