@@ -68,6 +68,17 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa
 
                 Else
                     'TF não possui detalhes de parcela a serem buscadas - nesse caso executamos somente as outras abas que exigem alteração no cabeçalho
+                    Carrega_Dados_Cabecalho()
+
+                    CarregarTabelaContabil()
+
+                    Controla_Botoes(Botoes_Registro.Desbloqueado)
+
+                    frm_Principal.st_Status.Text = "Pronto."
+
+                    Loading_Fim(False)
+
+                    Return
                 End If
 
                 ' An empty result unlocks the buttons and returns early, so the header, payments,
