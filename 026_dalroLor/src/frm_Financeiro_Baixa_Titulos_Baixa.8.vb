@@ -45,13 +45,13 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa
                 ' client advance flag and "CP" uses the supplier advance flag.
                 If Mid(lab_Origem.Text, 1, 2) = "CR" Then
 
-                    If X_Exibir_Adiantamentos_Todas_Filiais = True Then
+                    If X_Exibir_Adiantamentos_Todas_Filiais = False Then
 
                         Sql = "SELECT ISNULL(SUM(VL_SAIDA),0) AS VL_SAIDA" &
                             " FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS" &
                             " WHERE (CD_EMPRESA = " & Codigo_Empresa & ")" &
                             " AND (CD_FILIAL = " & Codigo_Filial & ")" &
-                            " GROUP BY CD_CONTA_CORRENTE_SAIDA, CD_ENTIDADE, X_ADTO_CLIENTE" &
+                            " GROUP BY CD_ENTIDADE, X_ADTO_CLIENTE" &
                             " HAVING CD_ENTIDADE = " & Cd_Entidade &
                             " AND X_ADTO_CLIENTE = 1 "
 
@@ -68,13 +68,13 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa
 
                 ElseIf Mid(lab_Origem.Text, 1, 2) = "CP" Then
 
-                    If X_Exibir_Adiantamentos_Todas_Filiais = True Then
+                    If X_Exibir_Adiantamentos_Todas_Filiais = False Then
 
                         Sql = "SELECT ISNULL(SUM(VL_SAIDA),0) AS VL_SAIDA " &
                                     " FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS" &
                                     " WHERE (CD_EMPRESA = " & Codigo_Empresa & ")" &
                                     " AND (CD_FILIAL = " & Codigo_Filial & ")" &
-                                    " GROUP BY CD_CONTA_CORRENTE_ENTRADA, CD_ENTIDADE, X_ADTO_FORNECEDOR" &
+                                    " GROUP BY CD_ENTIDADE, X_ADTO_FORNECEDOR" &
                                     " HAVING CD_ENTIDADE = " & Cd_Entidade &
                                     " AND X_ADTO_FORNECEDOR = 1 "
 
@@ -112,13 +112,13 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa
                 If Mid(lab_Origem.Text, 1, 2) = "CR" Then
 
 
-                    If X_Exibir_Adiantamentos_Todas_Filiais = True Then
+                    If X_Exibir_Adiantamentos_Todas_Filiais = False Then
 
                         Sql = "SELECT ISNULL(SUM(VL_ENTRADA),0) AS VL_ENTRADA" &
                             " FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS" &
                             " WHERE (CD_EMPRESA = " & Codigo_Empresa & ")" &
                             " AND (CD_FILIAL = " & Codigo_Filial & ")" &
-                            " GROUP BY CD_CONTA_CORRENTE_SAIDA, CD_ENTIDADE, X_ADTO_CLIENTE" &
+                            " GROUP BY CD_ENTIDADE, X_ADTO_CLIENTE" &
                             " HAVING CD_ENTIDADE = " & Cd_Entidade &
                             " AND X_ADTO_CLIENTE = 1"
 
@@ -135,13 +135,13 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa
 
                 ElseIf Mid(lab_Origem.Text, 1, 2) = "CP" Then
 
-                    If X_Exibir_Adiantamentos_Todas_Filiais = True Then
+                    If X_Exibir_Adiantamentos_Todas_Filiais = False Then
 
                         Sql = "SELECT ISNULL(SUM(VL_ENTRADA),0) AS VL_ENTRADA" &
                                         " FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS" &
                                         " WHERE (CD_EMPRESA = " & Codigo_Empresa & ")" &
                                         " AND (CD_FILIAL = " & Codigo_Filial & ")" &
-                                        " GROUP BY CD_CONTA_CORRENTE_ENTRADA, CD_ENTIDADE, X_ADTO_FORNECEDOR" &
+                                        " GROUP BY CD_ENTIDADE, X_ADTO_FORNECEDOR" &
                                         " HAVING CD_ENTIDADE = " & Cd_Entidade &
                                         " AND X_ADTO_FORNECEDOR = 1"
 
