@@ -95,10 +95,9 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
 
         Catch exc As Exception
 
-            ' Any failure in this check is shown as the required-field message on the current
-            ' account box, whatever the actual cause.
-            Call Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Corrente_Baixa,
-                               "Código da Conta Corrente de Saída é Obrigatório.", ErrorIconAlignment.MiddleLeft)
+            ' Any failure in this check is reported with its actual cause.
+            Call Trata_Erros(exc.Message & vbCrLf & "Natureza do Evento: " &
+                              System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 
         End Try
 
@@ -146,6 +145,8 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
                 End If
 
                 If verificaEntidadeEstrangeira(Cd_Entidade) Then
+                    ' A foreign entity without a registration number has nothing to match, so 0 is kept.
+                    If sql.Length = 0 Then Exit Function
                     ' X_ATRIBUTO is 1 on the "Contas a Receber" tab and 2 on any other tab.
                     Cod_Sql = $"SELECT CD_CONTA, DS_CONTA FROM DBO.TBL_CONTABIL_PLANO_CONTAS WHERE ({sql.ToString()}) AND (X_ATRIBUTO = {If(tab_Principal.SelectedTab.Text = "Contas a Receber", "1", "2")}) AND (CD_EMPRESA = " & Codigo_Empresa & ")"
                 ElseIf X_Usa_Conta_CTB_Matriz_Filial Then
@@ -364,6 +365,8 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
 
         ' Decimal-only key filtering is tied to these column positions. Reordering the grid's
         ' columns changes which cells receive it.
+        RemoveHandler e.Control.KeyPress, AddressOf Grid_Numeros_Decimal
+
         If CType(sender, DataGridView).CurrentCell.ColumnIndex = 17 Then
             AddHandler e.Control.KeyPress, AddressOf Grid_Numeros_Decimal
         End If
