@@ -308,9 +308,16 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
 
                     If validarFiliaisCarteiraPagamento Then
                         ' When this flag is set, ValidarFiliaisFormaPagamento supplies the SQL.
-                        ' CInt throws on numeric text outside the Integer range, such as
-                        ' "99999999999". The Catch then reports it and leaves e.Cancel false.
-                        Campos = ValidarFiliaisFormaPagamento(CInt(txt_FrPagto.Text), True, False)
+                        ' Numeric text outside the Integer range, such as "99999999999", cannot
+                        ' be a known code, so it is reported and validation is cancelled.
+                        Try
+                            Campos = ValidarFiliaisFormaPagamento(CInt(txt_FrPagto.Text), True, False)
+                        Catch exFaixa As OverflowException
+                            lbl_FrPagto.Text = ""
+                            Call Provider_Erro(frm_Principal.ErrorProvider, txt_FrPagto, "Nenhuma Forma de Pagamento com este Código", ErrorIconAlignment.MiddleLeft)
+                            e.Cancel = True
+                            Exit Sub
+                        End Try
                     Else
                         Campos = "SELECT DS_FORMA_PAGAMENTO " & _
                                     "FROM DBO.TBL_FINANCEIRO_FORMAS_PAGAMENTO " & _
