@@ -26,22 +26,20 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
                     Ds_Titulos.Tables(0).GetChanges()
                     For Pos_Atual = 0 To Me.dgv_Titulos.RowCount - 1
                         If CDbl(Me.dgv_Titulos.Rows(Pos_Atual).Cells("VL_SALDO_TOTAL").Value) > 0 Then
-                            Dim Id_Baixa As Integer = 0
+                            'Buscar o id máximo das tabelas tbl_financeiro_titulos_areceber_baixas, onde foi feito a baixa recebimento
+                            Dim Id_Baixa As Integer = retornarValorConsulta(Of Integer)("SELECT TOP 1 CD_ID FROM TBL_FINANCEIRO_TITULOS_ARECEBER_BAIXAS WHERE CD_LANCAMENTO = " & Me.dgv_Titulos.Rows(Pos_Atual).Cells("CD_LANCAMENTO").Value &
+                                                                            " AND NR_PARCELA = " & Me.dgv_Titulos.Rows(Pos_Atual).Cells("NR_PARCELA").Value & " ORDER BY DT_CADASTRO DESC ", 0, False)
 
                             'Antes de tentar gerar o recibo, verificar se já não existe recibo gerado neste lançamento e parcela   
 
                             If Busca_Count("TBL_FINANCEIRO_RECIBO", "CD_LANCAMENTO_CR = " & Me.dgv_Titulos.Rows(Pos_Atual).Cells("CD_LANCAMENTO").Value & _
-                                " AND NR_PARCELA = " & Me.dgv_Titulos.Rows(Pos_Atual).Cells("NR_PARCELA").Value & " AND CD_ITEM = 1  AND CD_ID_BAIXA IS NULL") <= 0 Then
+                                " AND NR_PARCELA = " & Me.dgv_Titulos.Rows(Pos_Atual).Cells("NR_PARCELA").Value & " AND CD_ITEM = 1  AND (CD_ID_BAIXA IS NULL OR CD_ID_BAIXA = " & Id_Baixa & ")") <= 0 Then
                                 Vl_Juros = Me.dgv_Titulos.Rows(Pos_Atual).Cells("VL_JUROS").Value
                                 Vl_Multa = Me.dgv_Titulos.Rows(Pos_Atual).Cells("VL_MULTA").Value
                                 If Not X_Gerar_Multa_Separado Then
                                     Vl_Juros = Vl_Juros + Vl_Multa
                                     Vl_Multa = 0
                                 End If
-
-                                'Buscar o id máximo das tabelas tbl_financeiro_titulos_areceber_baixas, onde foi feito a baixa recebimento
-                                Id_Baixa = retornarValorConsulta(Of Integer)("SELECT TOP 1 CD_ID FROM TBL_FINANCEIRO_TITULOS_ARECEBER_BAIXAS WHERE CD_LANCAMENTO = " & Me.dgv_Titulos.Rows(Pos_Atual).Cells("CD_LANCAMENTO").Value &
-                                                                            " AND NR_PARCELA = " & Me.dgv_Titulos.Rows(Pos_Atual).Cells("NR_PARCELA").Value & " ORDER BY DT_CADASTRO DESC ", 0, False)
 
                                 frm_Principal.st_Status.Text = "Aguarde... Gerando Recibo."
                                 Application.DoEvents()
@@ -55,7 +53,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
                             frm_Principal.st_Status.Text = "Aguarde... Montando Filtros."
                             Application.DoEvents()
                             Dim filtro As New System.Text.StringBuilder
-                            filtro.Append($"AND {"{SRE_FINANCEIRO_RECIBO.CD_ID_BAIXA}"} = {Id_Baixa}")
+                            filtro.Append($"AND ({"IsNull({SRE_FINANCEIRO_RECIBO.CD_ID_BAIXA})"} OR {"{SRE_FINANCEIRO_RECIBO.CD_ID_BAIXA}"} = {Id_Baixa})")
 
                             If Variaveis.Ds_Formula_Relatorio = "" Then
                                 Variaveis.Ds_Formula_Relatorio = "{SRE_FINANCEIRO_RECIBO.CD_LANCAMENTO_CR} = " & Me.dgv_Titulos.Rows(Pos_Atual).Cells("CD_LANCAMENTO").Value & " AND {SRE_FINANCEIRO_RECIBO.NR_PARCELA} = " & Me.dgv_Titulos.Rows(Pos_Atual).Cells("NR_PARCELA").Value & " AND {SRE_FINANCEIRO_RECIBO.CD_ITEM} = 1 " & filtro.ToString & " "
@@ -82,11 +80,11 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
                             'Antes de tentar gerar o recibo, verificar se já não existe recibo gerado neste lançamento e parcela    
 
                             'Buscar o id maximo das tabelas tbl_financeiro_titulos_apagar_baixas, onde foi feito a baixa recebimento
-                            Dim Id_Baixa As Integer = retornarValorConsulta(Of Integer)("SELECT CD_ID FROM TBL_FINANCEIRO_TITULOS_APAGAR_BAIXAS WHERE CD_LANCAMENTO = " & Me.dgv_Titulos.Rows(Pos_Atual).Cells("CD_LANCAMENTO").Value &
-                                                                            " AND NR_PARCELA = " & Me.dgv_Titulos.Rows(Pos_Atual).Cells("NR_PARCELA").Value & " ", 0, False)
+                            Dim Id_Baixa As Integer = retornarValorConsulta(Of Integer)("SELECT TOP 1 CD_ID FROM TBL_FINANCEIRO_TITULOS_APAGAR_BAIXAS WHERE CD_LANCAMENTO = " & Me.dgv_Titulos.Rows(Pos_Atual).Cells("CD_LANCAMENTO").Value &
+                                                                            " AND NR_PARCELA = " & Me.dgv_Titulos.Rows(Pos_Atual).Cells("NR_PARCELA").Value & " ORDER BY CD_ID DESC ", 0, False)
 
                             If Busca_Count("TBL_FINANCEIRO_RECIBO", "CD_LANCAMENTO_CP = " & Me.dgv_Titulos.Rows(Pos_Atual).Cells("CD_LANCAMENTO").Value & _
-                                           " AND NR_PARCELA = " & Me.dgv_Titulos.Rows(Pos_Atual).Cells("NR_PARCELA").Value & " AND CD_ITEM = 1 AND CD_ID_BAIXA IS NULL ") <= 0 Then
+                                           " AND NR_PARCELA = " & Me.dgv_Titulos.Rows(Pos_Atual).Cells("NR_PARCELA").Value & " AND CD_ITEM = 1 AND (CD_ID_BAIXA IS NULL OR CD_ID_BAIXA = " & Id_Baixa & ") ") <= 0 Then
                                 frm_Principal.st_Status.Text = "Aguarde... Gerando Recibo."
                                 Application.DoEvents()
                                 CnBanco.Execute("INSERT INTO DBO.TBL_FINANCEIRO_RECIBO (    CD_EMPRESA,             CD_FILIAL,            CD_USUARIO,             CD_USUARIOAT,           CD_LANCAMENTO_CP,                                                   CD_ENTIDADE,                                                  CD_ITEM,      DS_EXTENSO,                                                                         DS_REFERENTE,                                                                             CD_ORIGEM_DADOS, DT_CADASTRO, DT_ATUALIZACAO, VL_RECIBO,                                                                                                                                                                                 VL_JURO,                             VL_MULTA,                            VL_TOTAL,                                                                               VL_DESCONTO,                                                                              VL_SALDO,                                                                          NR_DOCUMENTO,                                                      NR_PARCELA,                                                DT_VENCIMENTO,                                                                                                                  DT_RECIBO,                            DS_NOMINAL, CD_ID_BAIXA                  )" &
