@@ -61,9 +61,9 @@ Partial Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
         Dim adiantamento As Decimal
 
         If Variaveis.X_Exibir_Adiantamentos_Todas_Filiais Then
-            adiantamento = BuscaValorAdiantamentoPorFilial(codigoEntidade)
-        Else
             adiantamento = BuscaValorAdiantamentoTodasFiliais(codigoEntidade)
+        Else
+            adiantamento = BuscaValorAdiantamentoPorFilial(codigoEntidade)
         End If
 
         Return adiantamento
@@ -121,7 +121,9 @@ Partial Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
 
     Private Function BuscarContaCorrenteAdiantamento(codigoEntidade As String) As String
         Dim repositorio As Repositorio.RepositorioBase = New Repositorio.RepositorioBase()
-        Return repositorio.BuscarPorQuery(Of String)($"SELECT CD_CONTA_CORRENTE_ENTRADA FROM TBL_ENTIDADES_ADIANTAMENTOS where CD_EMPRESA = {Codigo_Empresa} AND CD_ENTIDADE = '{Replace(codigoEntidade, "'", "''")}' AND X_ADTO_FORNECEDOR = 1")
+        Dim campoTipo As String = "X_ADTO_FORNECEDOR"
+        If frm_Financeiro_Baixa_Titulos.tab_Titulos.SelectedTab.Text = "Contas a Receber" Then campoTipo = "X_ADTO_CLIENTE"
+        Return repositorio.BuscarPorQuery(Of String)($"SELECT CD_CONTA_CORRENTE_ENTRADA FROM TBL_ENTIDADES_ADIANTAMENTOS where CD_EMPRESA = {Codigo_Empresa} AND CD_ENTIDADE = '{Replace(codigoEntidade, "'", "''")}' AND {campoTipo} = 1")
     End Function
 
     Private Sub cmb_Baixa_Adto_Cliente_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmb_Baixa_Adto_Cliente.SelectedIndexChanged
