@@ -163,6 +163,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
                     ' Cleared before asking, so a value from an earlier load does not carry into
                     ' this one.
                     cdContaAdiantamento = 0
+                    vlSaldoContaAdiantamento = 0
 
                     ' vbDefaultButton2 makes No the default answer.
                     If MsgBox("Atenção! O fornecedor atual possui adiantamento em aberto em várias contas." & vbCrLf & "Deseja efetuar a seleção da conta corrente?", vbYesNo + vbQuestion + vbDefaultButton2, My.Application.Info.Title) = MsgBoxResult.Yes Then
@@ -191,7 +192,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
 
     Private Sub AtualizarValoresJurosMultaSaldo()
         ' Sum over an empty DataTable yields DBNull, which CDbl cannot convert, so the labels are
-        ' left as they are when there are no rows. Formatting still runs either way.
+        ' set to zero when there are no rows. Formatting still runs either way.
         If dgv_Titulos.RowCount > 0 Then
             ' An empty filter sums every row of the table, not only rows visible through the
             ' binding.
@@ -199,6 +200,11 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
             lbl_VlJuros_Selecionado.Text = CDbl(Ds_Titulos.Tables("SRE_TMP_FINANCEIRO_TITULOS_ABAIXAR_MULTIPLOS").Compute("Sum(VL_JUROS)", ""))
             lbl_VlSaldo_Selecionado.Text = CDbl(Ds_Titulos.Tables("SRE_TMP_FINANCEIRO_TITULOS_ABAIXAR_MULTIPLOS").Compute("Sum(VL_SALDO)", ""))
             lbl_VlSaldo_Total_Selecionado.Text = CDbl(Ds_Titulos.Tables("SRE_TMP_FINANCEIRO_TITULOS_ABAIXAR_MULTIPLOS").Compute("Sum(VL_SALDO_TOTAL)", ""))
+        Else
+            lbl_VlMulta_Selecionado.Text = 0
+            lbl_VlJuros_Selecionado.Text = 0
+            lbl_VlSaldo_Selecionado.Text = 0
+            lbl_VlSaldo_Total_Selecionado.Text = 0
         End If
         Call Formata_Campos()
     End Sub
