@@ -301,15 +301,15 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
                                 If .State = 1 Then .Close()
 
                                 'Soma os valores de Saída pela entidade
-                                If X_Exibir_Adiantamentos_Todas_Filiais = True Then
-                                    vSql = "SELECT ISNULL(SUM(VL_SAIDA),0) AS VL_SAIDA, CD_CONTA_CORRENTE_SAIDA FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS " &
+                                If X_Exibir_Adiantamentos_Todas_Filiais = False Then
+                                    vSql = "SELECT ISNULL(SUM(VL_SAIDA),0) AS VL_SAIDA FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS " &
                                            "WHERE (CD_EMPRESA = " & Codigo_Empresa & ") AND (CD_FILIAL = " & Codigo_Filial & ") " &
-                                           "GROUP BY CD_CONTA_CORRENTE_SAIDA, CD_ENTIDADE, X_ADTO_CLIENTE " &
+                                           "GROUP BY CD_ENTIDADE, X_ADTO_CLIENTE " &
                                            "HAVING CD_ENTIDADE = " & dgv_Titulos.Rows(i).Cells("CD_ENTIDADE").Value & " AND X_ADTO_CLIENTE = 1 "
                                 Else
-                                    vSql = "SELECT ISNULL(SUM(VL_SAIDA),0) AS VL_SAIDA, CD_CONTA_CORRENTE_SAIDA FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS " &
+                                    vSql = "SELECT ISNULL(SUM(VL_SAIDA),0) AS VL_SAIDA FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS " &
                                            "WHERE (CD_EMPRESA = " & Codigo_Empresa & ") " &
-                                           "GROUP BY CD_CONTA_CORRENTE_SAIDA, CD_ENTIDADE, X_ADTO_CLIENTE " &
+                                           "GROUP BY CD_ENTIDADE, X_ADTO_CLIENTE " &
                                            "HAVING CD_ENTIDADE = " & dgv_Titulos.Rows(i).Cells("CD_ENTIDADE").Value & " AND X_ADTO_CLIENTE = 1 "
                                 End If
 
@@ -327,15 +327,15 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
                                 If .State = 1 Then .Close()
 
                                 'Soma os valores de Entrada pela entidade
-                                If X_Exibir_Adiantamentos_Todas_Filiais = True Then
-                                    vSql = "SELECT ISNULL(SUM(VL_ENTRADA),0) AS VL_ENTRADA, CD_CONTA_CORRENTE_SAIDA FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS " &
+                                If X_Exibir_Adiantamentos_Todas_Filiais = False Then
+                                    vSql = "SELECT ISNULL(SUM(VL_ENTRADA),0) AS VL_ENTRADA FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS " &
                                            "WHERE (CD_EMPRESA = " & Codigo_Empresa & ") AND (CD_FILIAL = " & Codigo_Filial & ") " &
-                                           "GROUP BY CD_CONTA_CORRENTE_SAIDA, CD_ENTIDADE, X_ADTO_CLIENTE " &
+                                           "GROUP BY CD_ENTIDADE, X_ADTO_CLIENTE " &
                                            "HAVING CD_ENTIDADE = " & dgv_Titulos.Rows(i).Cells("CD_ENTIDADE").Value & " AND X_ADTO_CLIENTE = 1"
                                 Else
-                                    vSql = "SELECT ISNULL(SUM(VL_ENTRADA),0) AS VL_ENTRADA, CD_CONTA_CORRENTE_SAIDA FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS " &
+                                    vSql = "SELECT ISNULL(SUM(VL_ENTRADA),0) AS VL_ENTRADA FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS " &
                                     "WHERE (CD_EMPRESA = " & Codigo_Empresa & ") " &
-                                    "GROUP BY CD_CONTA_CORRENTE_SAIDA, CD_ENTIDADE, X_ADTO_CLIENTE " &
+                                    "GROUP BY CD_ENTIDADE, X_ADTO_CLIENTE " &
                                     "HAVING CD_ENTIDADE = " & dgv_Titulos.Rows(i).Cells("CD_ENTIDADE").Value & " AND X_ADTO_CLIENTE = 1"
                                 End If
 
@@ -357,6 +357,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
 
                                 If CDbl(Valor_Adto) < CDbl(lbl_VlSaldo_Total_Selecionado.Text) Then
                                     Vl_Ref = Valor_Adto
+                                    If .State = 1 Then .Close()
                                     Return True
                                 End If
                             End If
