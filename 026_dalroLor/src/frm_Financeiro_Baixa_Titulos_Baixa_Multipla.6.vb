@@ -24,6 +24,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
 
             Dim Codigo_Historico_Caixa As Integer,
                 Codigo_Filial As Integer
+            Dim tarifasContabilizar As New List(Of KeyValuePair(Of Integer, Integer))
             Dim vendaLancamentoComissao As Mivorio.Empresarial.Dominio.Entidades.NotasFaturamento
 
             Dim _recebimentoHistoricoCaixa = _financeiroRepositorio.ObterHistoricoCaixa(New Mivorio.Empresarial.Entities.Usuarios.Usuario With {.Codigo = Variaveis.Codigo_Usuario}, 0)
@@ -240,6 +241,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
                     Dim Insert_TBL_Titulos_ARECEBER_Baixas_Recibo As New ADODB.Recordset
                     Dim Verifica_Remessa As Boolean = False
                     Dim Msg_Envio_Convenio_Boleto As String = ""
+                    Dim Falha_Convenio_Boleto As Boolean = False
                     ' One client-side recordset serves every row. It is closed and reopened per
                     ' row before AddNew.
                     Insert_TBL_Titulos_ARECEBER_Baixas_Recibo.ActiveConnection = ConexaoBd.CnBanco
@@ -273,6 +275,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
                                     ' instalment, the rest of this iteration is skipped. No
                                     ' payment row, credit limit, accounting entry or commission is
                                     ' written for it, and its messages are shown at the end.
+                                    Falha_Convenio_Boleto = True
                                     Continue For
                                 End If
 
@@ -297,10 +300,9 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
                             ' This item number is also passed to the credit limit procedure and
                             ' the cost-centre split for the same instalment.
                             Nr_Item_Parcela = Busca_MaxItem("CD_ITEM", "TBL_FINANCEIRO_TITULOS_ARECEBER_BAIXAS", "CD_LANCAMENTO = " & Me.dgv_Titulos.Rows(Ctrl).Cells("CD_LANCAMENTO").Value & " And NR_PARCELA = " & Me.dgv_Titulos.Rows(Ctrl).Cells("NR_PARCELA").Value)
-                            ' The launch code checked here comes from the current row of
-                            ' frm_Financeiro_Baixa_Titulos.dgv_Contas_AReceber, while the
-                            ' instalment number comes from this grid's row.
-                            If Verifica_Comando_Baixa_Comando_Alteracao_Convenio_Boleto("CR", frm_Financeiro_Baixa_Titulos.dgv_Contas_AReceber.CurrentRow.Cells("_CD_LANCAMENTO").Value, Me.dgv_Titulos.Rows(Ctrl).Cells("NR_PARCELA").Value) Then
+                            ' The launch code and the instalment number checked here both come
+                            ' from this grid's row.
+                            If Verifica_Comando_Baixa_Comando_Alteracao_Convenio_Boleto("CR", Me.dgv_Titulos.Rows(Ctrl).Cells("CD_LANCAMENTO").Value, Me.dgv_Titulos.Rows(Ctrl).Cells("NR_PARCELA").Value) Then
                                 Verifica_Remessa = CBool(Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, "X_GEROU_REMESSA", "SEL_FINANCEIRO_TITULOS_ARECEBER_PESQUISA_BAIXA_TITULOS", "CD_LANCAMENTO = " & Me.dgv_Titulos.Rows(Ctrl).Cells("CD_LANCAMENTO").Value & " AND NR_PARCELA = " & Me.dgv_Titulos.Rows(Ctrl).Cells("NR_PARCELA").Value, "", ""))
                             Else
                                 Verifica_Remessa = False
@@ -614,11 +616,12 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
 
                                     Insert_TBL_Financeiro_Conta_Corrente_Lancamentos_Diarios.Update()
 
-                                    ' These two locals outlive the loop, so only the last card-fee
-                                    ' entry written in the batch reaches contabilizarTarifa below.
-                                    ' When no fee entry is written they stay at 0.
+                                    ' Every card-fee entry written in the batch is kept for
+                                    ' contabilizarTarifa below.
+                                    ' When no fee entry is written these two locals stay at 0.
                                     Codigo_Historico_Caixa = Insert_TBL_Financeiro_Conta_Corrente_Lancamentos_Diarios.Fields("CD_LANCAMENTO").Value
                                     Codigo_Filial = Insert_TBL_Financeiro_Conta_Corrente_Lancamentos_Diarios.Fields("CD_FILIAL").Value
+                                    tarifasContabilizar.Add(New KeyValuePair(Of Integer, Integer)(Codigo_Historico_Caixa, Codigo_Filial))
 
                                     Insert_TBL_Financeiro_Conta_Corrente_Lancamentos_Diarios.Close()
 
@@ -735,6 +738,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
                                 End If
                             End If
 
+                            percentualComissao = 0
                             If IsNumeric(Me.dgv_Titulos.Rows(Ctrl).Cells("CD_NOTA_FATURAMENTO").Value) Then
                                 codigoVenda = Me.dgv_Titulos.Rows(Ctrl).Cells("CD_NOTA_FATURAMENTO").Value
                                 percentualComissao = _repositorioFinanceiro.ObterPercentualComissaoContasReceber(codigoVenda, Variaveis.Codigo_Empresa, Variaveis.Codigo_Filial)
@@ -772,13 +776,13 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
                         Insert_TBL_Titulos_ARECEBER_Baixas = Nothing
                     Next
                     Loading_Fim(False)
-                    ' Any text collected from the gateway slip check, including the "Baixada com
-                    ' sucesso" lines, ends the run here. The advance, the success message, receipt
-                    ' printing, fee accounting and Dispose below are then skipped for the whole
-                    ' batch.
+                    ' Any text collected from the gateway slip check is shown here. Only a
+                    ' returned gateway message ends the run, and the advance, the success message,
+                    ' receipt printing, fee accounting and Dispose below are then skipped for the
+                    ' whole batch.
                     If Not String.IsNullOrEmpty(Msg_Envio_Convenio_Boleto) Then
                         MsgBox(Msg_Envio_Convenio_Boleto, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, My.Application.Info.Title)
-                        Exit Sub
+                        If Falha_Convenio_Boleto Then Exit Sub
                     End If
                 Case "Contas a Pagar"
                     ' Payables are written entirely by BaixaMultiplaContaPagar.
@@ -814,7 +818,10 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
                 Case "Contas a Receber"
                     ' Codigo_Historico_Caixa and Codigo_Filial are only assigned inside the
                     ' receivables loop. On the payables tab both arguments are therefore 0.
-                    contabilizarTarifa(True, Codigo_Historico_Caixa, 2, Codigo_Filial)
+                    For Each tarifa In tarifasContabilizar
+                        contabilizarTarifa(True, tarifa.Key, 2, tarifa.Value)
+                    Next
+                    If tarifasContabilizar.Count = 0 Then contabilizarTarifa(True, Codigo_Historico_Caixa, 2, Codigo_Filial)
                 Case "Contas a Pagar"
                     contabilizarTarifa(False, Codigo_Historico_Caixa, 3, Codigo_Filial)
             End Select
