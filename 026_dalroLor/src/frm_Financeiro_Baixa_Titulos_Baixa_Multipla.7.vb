@@ -47,9 +47,8 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
                 If rsDB.State = ADODB.ObjectStateEnum.adStateOpen Then
                     rsDB.Close()
                 End If
+                Loading_Fim(False)
             End Try
-
-            Loading_Fim(False)
         End If
     End Sub
 
