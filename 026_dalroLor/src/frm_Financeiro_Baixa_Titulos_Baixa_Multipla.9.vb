@@ -7,6 +7,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
     Inherits System.Windows.Forms.Form
 
     Private Sub Gerar_Baixa_Adiantamento()
+        Dim Rst_Adiantamento As Recordset = Nothing
         Try
             If Variaveis.X_Permitir_Baixar_Adto Then
                 Dim vlrTotSaida As String
@@ -39,7 +40,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
                 frm_Principal.st_Status.Text = "Aguarde... Verificando se o Existem Adiantamentos Financeiros."
                 System.Windows.Forms.Application.DoEvents()
 
-                Dim Rst_Adiantamento As New Recordset
+                Rst_Adiantamento = New Recordset
                 With Rst_Adiantamento
                     .ActiveConnection = ConexaoBd.CnBanco
                     .CursorLocation = CursorLocationEnum.adUseClient
@@ -59,7 +60,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
                                     frm_Principal.st_Status.Text = "Aguarde... Buscando Dados Adiantamentos - Saída."
                                     System.Windows.Forms.Application.DoEvents()
                                     If .State = 1 Then .Close()
-                                    If Variaveis.X_Exibir_Adiantamentos_Todas_Filiais Then
+                                    If Not Variaveis.X_Exibir_Adiantamentos_Todas_Filiais Then
                                         SQL = "SELECT ISNULL(SUM(VL_SAIDA),0) AS VL_SAIDA, CD_CONTA_CORRENTE_SAIDA FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS WHERE (CD_EMPRESA = " & Variaveis.Codigo_Empresa & ") AND (CD_FILIAL = " & Variaveis.Codigo_Filial & ") GROUP BY CD_CONTA_CORRENTE_SAIDA, CD_ENTIDADE, X_ADTO_CLIENTE HAVING CD_ENTIDADE = " & dgv_Titulos.Rows(i).Cells("CD_ENTIDADE").Value & " AND X_ADTO_CLIENTE = 1 "
                                     Else
                                         SQL = "SELECT ISNULL(SUM(VL_SAIDA),0) AS VL_SAIDA, CD_CONTA_CORRENTE_SAIDA FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS WHERE (CD_EMPRESA = " & Variaveis.Codigo_Empresa & ") GROUP BY CD_CONTA_CORRENTE_SAIDA, CD_ENTIDADE, X_ADTO_CLIENTE HAVING CD_ENTIDADE = " & dgv_Titulos.Rows(i).Cells("CD_ENTIDADE").Value & " AND X_ADTO_CLIENTE = 1 "
@@ -68,14 +69,16 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
 
                                     Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst_Adiantamento, SQL)
                                     SQL = String.Empty
-                                    If .RecordCount > 0 Then
-                                        VlrTotSaida = .Fields("VL_SAIDA").Value
-                                    End If
+                                    ' One row per account: the entity's advance adds up every row.
+                                    Do While Not .EOF
+                                        VlrTotSaida = CDbl(VlrTotSaida) + CDbl(.Fields("VL_SAIDA").Value)
+                                        .MoveNext()
+                                    Loop
 
                                     frm_Principal.st_Status.Text = "Aguarde... Buscando Dados Adiantamentos - Entrada."
                                     System.Windows.Forms.Application.DoEvents()
                                     If .State = 1 Then .Close()
-                                    If Variaveis.X_Exibir_Adiantamentos_Todas_Filiais Then
+                                    If Not Variaveis.X_Exibir_Adiantamentos_Todas_Filiais Then
                                         SQL = "SELECT ISNULL(SUM(VL_ENTRADA),0) AS VL_ENTRADA, CD_CONTA_CORRENTE_SAIDA FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS WHERE (CD_EMPRESA = " & Variaveis.Codigo_Empresa & ") AND (CD_FILIAL = " & Variaveis.Codigo_Filial & ") GROUP BY CD_CONTA_CORRENTE_SAIDA, CD_ENTIDADE, X_ADTO_CLIENTE HAVING CD_ENTIDADE = " & dgv_Titulos.Rows(i).Cells("CD_ENTIDADE").Value & " AND X_ADTO_CLIENTE = 1"
                                     Else
                                         SQL = "SELECT ISNULL(SUM(VL_ENTRADA),0) AS VL_ENTRADA, CD_CONTA_CORRENTE_SAIDA FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS WHERE (CD_EMPRESA = " & Variaveis.Codigo_Empresa & ") GROUP BY CD_CONTA_CORRENTE_SAIDA, CD_ENTIDADE, X_ADTO_CLIENTE HAVING CD_ENTIDADE = " & dgv_Titulos.Rows(i).Cells("CD_ENTIDADE").Value & " AND X_ADTO_CLIENTE = 1"
@@ -83,9 +86,12 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
 
                                     Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst_Adiantamento, SQL)
                                     SQL = String.Empty
-                                    If .RecordCount > 0 Then
-                                        VlrTotEntrada = .Fields("VL_ENTRADA").Value
-                                    End If
+                                    Do While Not .EOF
+                                        VlrTotEntrada = CDbl(VlrTotEntrada) + CDbl(.Fields("VL_ENTRADA").Value)
+                                        .MoveNext()
+                                    Loop
+                                    ' The account below is read from the first row.
+                                    If .RecordCount > 0 Then .MoveFirst()
 
                                     VlTotCre = VlrTotEntrada - VlrTotSaida
                                     VlTotCre = Format(VlTotCre, "Standard")
@@ -149,6 +155,8 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
         Catch ex As Exception
             Procedures.Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name(), Me.Name(), Nothing)
 
+        Finally
+            If Rst_Adiantamento IsNot Nothing AndAlso Rst_Adiantamento.State = 1 Then Rst_Adiantamento.Close()
         End Try
     End Sub
 
@@ -177,7 +185,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
                             Call BuscarHistorico()
                             vlInseridoAdiantamento = vlTotalAdiantamento
                         Else
-                            vlInseridoAdiantamento = vlAdiantamentoTitulo
+                            vlInseridoAdiantamento = Math.Min(vlTotalAdiantamento, vlAdiantamentoTitulo)
                         End If
 
                         ConexaoBd.CnBanco.Execute("INSERT INTO DBO.TBL_ENTIDADES_ADIANTAMENTOS(    CD_ENTIDADE,                                                  CD_ITEM, NR_PARCELA,                                                         CD_CONTA_CORRENTE_ENTRADA,    CD_EMPRESA,             CD_FILIAL,             VL_ENTRADA,                                  DT_LANCAMENTO,                                                                                CD_LCTO_CP,                                                      DS_REFERENTE,                                                                               X_ADTO_FORNECEDOR)" &
@@ -197,7 +205,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
                             Call BuscarHistorico()
                             vlInseridoAdiantamento = vlTotalAdiantamento
                         Else
-                            vlInseridoAdiantamento = vlAdiantamentoTitulo
+                            vlInseridoAdiantamento = Math.Min(vlTotalAdiantamento, vlAdiantamentoTitulo)
                         End If
 
                         ConexaoBd.CnBanco.Execute("INSERT INTO DBO.TBL_ENTIDADES_ADIANTAMENTOS(    CD_ENTIDADE,                                                  CD_ITEM, NR_PARCELA,                                                         CD_CONTA_CORRENTE_ENTRADA,    CD_EMPRESA,             CD_FILIAL,             VL_ENTRADA,                                  DT_LANCAMENTO,                                                                                CD_LCTO_CP,                                                      DS_REFERENTE,                                                                               X_ADTO_FORNECEDOR)" &
