@@ -293,7 +293,10 @@ Public Class frm_Financeiro_Baixa_Titulos_Dados_Gerar_Agrupamento
             ' Mostra Tela de Pesquisa de Pessoas
             frm_Nome = Me.Name & "_" & Ds_Origem
             Call Centra_Pesquisa(frm_PesqEntidades, "frm_Clientes", False, False)
-            lbl_Entidade.Text = lbl_Entidade.Text & Get_Limite_Credito_Extenso(txt_Entidade.Text)
+            Dim Ds_Limite As String = Get_Limite_Credito_Extenso(txt_Entidade.Text)
+            If Not lbl_Entidade.Text.EndsWith(Ds_Limite) Then
+                lbl_Entidade.Text = lbl_Entidade.Text & Ds_Limite
+            End If
 
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
