@@ -490,9 +490,11 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
 
                                                 'POSICAO[151,165] - VALOR DESCONTO A SER CONCEDIDO
                                                 If FormatDecimalValue(.Fields("PR_DESC_BOLETO").Value.ToString()) > 0 Then
-                                                    stwArquivo.Write(FormatDecimalValue(.Fields("PR_DESC_BOLETO").Value.ToString()).PadLeft(16, "0").Replace(".", ""))
+                                                    vl_ValorDesconto = Math.Round(.Fields("VL_PARCELA").Value * (.Fields("PR_DESC_BOLETO").Value / 100), 2)
+                                                    stwArquivo.Write(FormatDecimalValue(Format(vl_ValorDesconto, "#0.00").ToString()).Replace(".", "").PadLeft(15, "0"))
                                                 Else
-                                                    stwArquivo.Write(FormatDecimalValue(.Fields("PR_DESC_BOLETO_CONTA_CORRENTE").Value.ToString()).PadLeft(16, "0").Replace(".", ""))
+                                                    vl_ValorDesconto = Math.Round(.Fields("VL_PARCELA").Value * (.Fields("PR_DESC_BOLETO_CONTA_CORRENTE").Value / 100), 2)
+                                                    stwArquivo.Write(FormatDecimalValue(Format(vl_ValorDesconto, "#0.00").ToString()).Replace(".", "").PadLeft(15, "0"))
                                                 End If
 
                                             Else
@@ -532,8 +534,6 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                             stwArquivo.Write(If(.Fields("X_GERAR_OCORRENCIA_ALTERACAO_VENCIMENTO").Value = True Or .Fields("X_GERAR_OCORRENCIA_BAIXA").Value = True, "09", Space(2)))
                                             'Branco - Uso Febraban
                                             stwArquivo.Write(Space(11) & vbNewLine)
-
-                                            vl_Contador_Registros += 1
 
                                         Else
 
@@ -699,6 +699,8 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
 
 
                                         '-----------------------------------------------------------------------------------------------------
+                                        vl_rua = ""
+                                        vl_bairro = ""
                                         If Not IsDBNull(.Fields("DS_ENDERECO_COBRANCA").Value) Then
                                             If Not IsDBNull(.Fields("DS_ENDERECO_COBRANCA").Value) Then
                                                 vl_rua = .Fields("DS_ENDERECO_COBRANCA").Value
@@ -894,6 +896,8 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                     rst_Titulos.Close()
 
                                     rst_Titulos = Nothing
+                                Else
+                                    .Close()
                                 End If
                             End With
 
@@ -956,7 +960,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                     'Fechar e Liberar RecordSet
                     rst_Convenio.Close()
                     ' The recordset is released only on the success path. On an exception, the
-                    ' Catch closes just the file.
+                    ' Catch closes the file and any recordset still open.
                     rst_Convenio = Nothing
 
                     With My.Forms.frm_Principal
@@ -982,6 +986,8 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                     If Not stwArquivo Is Nothing Then
                         stwArquivo.Close()
                     End If
+                    Fechar_Recordset(rst_Titulos)
+                    Fechar_Recordset(rst_Convenio)
                     Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & " " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
                 End Try
             End If
