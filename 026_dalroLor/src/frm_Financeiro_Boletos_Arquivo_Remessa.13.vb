@@ -123,6 +123,11 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
 
                     If Rst_Convenio.RecordCount = 0 Then
                         MsgBox("Nenhum Boleto à Gerar.", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, My.Application.Info.Title)
+                        Rst_Convenio.Close()
+                        Arquivo_Exporta.Close()
+                        File.Delete(clsDialogoPadrao.FileName)
+                        My.Forms.frm_Principal.st_Status.Text = "Pronto."
+                        Exit Sub
                     Else
 
                         ' The header is 400 characters. The parts written here are 1+1+7+2+15+5,
@@ -700,6 +705,8 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                 Catch ex As Exception
                     ' FECHA ARQUIVO DE REMESSA
                     Arquivo_Exporta.Close()
+                    Fechar_Recordset(Rst)
+                    Fechar_Recordset(Rst_Convenio)
                     ' The writer is closed in the Catch, but the partially written file stays on
                     ' disk under the chosen name.
                     Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
