@@ -76,6 +76,11 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
 
                         If .RecordCount = 0 Then
                             MsgBox("Nenhum Boleto à Gerar.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                            .Close()
+                            stm_Texto.Close()
+                            File.Delete(opn_Arquivo.FileName)
+                            frm_Principal.st_Status.Text = "Pronto."
+                            Exit Sub
                         Else
                             frm_Principal.st_Status.Text = "Aguarde... Exportando Cabeçalho."
 
@@ -154,15 +159,14 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rst_RemessaT, str_SQL)
                                 str_SQL = String.Empty
 
-                                ' The company document is taken from the first row only, so every
-                                ' row of this user's temporary table is expected to belong to the
-                                ' same company. Only dots, slashes and hyphens are removed; any
-                                ' other character stays and changes the length tested below.
-                                str_Cedente = Replace(rst_RemessaT.Fields("NR_CPFCNPJ_EMPRESA").Value, ".", "")
-                                str_Cedente = Replace(str_Cedente, "/", "")
-                                str_Cedente = Replace(str_Cedente, "-", "")
-
                                 If rst_RemessaT.RecordCount > 0 Then
+                                    ' The company document is taken from the first row only, so every
+                                    ' row of this user's temporary table is expected to belong to the
+                                    ' same company. Only dots, slashes and hyphens are removed; any
+                                    ' other character stays and changes the length tested below.
+                                    str_Cedente = Replace(rst_RemessaT.Fields("NR_CPFCNPJ_EMPRESA").Value, ".", "")
+                                    str_Cedente = Replace(str_Cedente, "/", "")
+                                    str_Cedente = Replace(str_Cedente, "-", "")
 
                                     Do While Not .EOF
                                         ' A value above zero on the bill's entity overrides the
@@ -225,7 +229,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                             ' agency and check digit, padded to 5; any other
                                             ' wallet sends "00000". A non-numeric first character
                                             ' makes CDbl raise.
-                                            If CDbl(str_D1) = 5 Then str_Cart_Cob = Utilidades.Preencher(rst_Config.Fields("NR_AGENCIA").Value & IIf(Not IsDBNull(rst_Config.Fields("NR_AGENCIA_DV").Value), rst_RemessaT.Fields("NR_AGENCIA_DV").Value, ""), 5, False, False) Else str_Cart_Cob = "00000"
+                                            If CDbl(str_D1) = 5 Then str_Cart_Cob = Utilidades.Preencher(rst_Config.Fields("NR_AGENCIA").Value & IIf(Not IsDBNull(rst_Config.Fields("NR_AGENCIA_DV").Value), rst_Config.Fields("NR_AGENCIA_DV").Value, ""), 5, False, False) Else str_Cart_Cob = "00000"
 
                                             str_13 = GetCodigoOcorrencia(rst_RemessaT.Fields("X_GERAR_OCORRENCIA_BAIXA").Value, rst_RemessaT.Fields("NR_CONVENIO").Value)
                                             str_IOF = "0000000000"
@@ -316,7 +320,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
 
                                             str_D1 = Mid(rst_Config.Fields("NR_CARTEIRA").Value, 1, 1)
 
-                                            If CDbl(str_D1) = 5 Then str_Cart_Cob = Utilidades.Preencher(rst_Config.Fields("NR_AGENCIA").Value & IIf(Not IsDBNull(rst_Config.Fields("NR_AGENCIA_DV").Value), rst_RemessaT.Fields("NR_AGENCIA_DV").Value, ""), 5, False, False) Else str_Cart_Cob = "00000"
+                                            If CDbl(str_D1) = 5 Then str_Cart_Cob = Utilidades.Preencher(rst_Config.Fields("NR_AGENCIA").Value & IIf(Not IsDBNull(rst_Config.Fields("NR_AGENCIA_DV").Value), rst_Config.Fields("NR_AGENCIA_DV").Value, ""), 5, False, False) Else str_Cart_Cob = "00000"
                                             str_13 = "01"
                                             ' NR_DOCUMENTO is written as ten digits at positions
                                             ' 111 to 120.
@@ -390,7 +394,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                             str_M2 = Replace(Trim(rst_RemessaT.Fields("NR_CEP_COBRANCA").Value), "-", "")
                                             str_M2 = Replace(str_M2, ".", "")
                                             str_Cidade = Microsoft.VisualBasic.Left(Trim(rst_RemessaT.Fields("DS_CIDADE_COBRANCA").Value), 15)
-                                            str_UF = rst_RemessaT.Fields("DS_UF_COBRANCA").Value
+                                            str_UF = rst_RemessaT.Fields("DS_UF_COBRANCA").Value.ToString
                                         Else
                                             str_M2 = Replace(Trim(rst_RemessaT.Fields("NR_CEP").Value), "-", "")
                                             str_M2 = Replace(str_M2, ".", "")
