@@ -146,6 +146,11 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                         If .RecordCount = 0 Then
 
                             MsgBox("Nenhum Boleto à Gerar.", vbExclamation + vbOKOnly, My.Application.Info.Title)
+                            .Close()
+                            Remessa.Close()
+                            File.Delete(Banco.FileName)
+                            frm_Principal.st_Status.Text = "Pronto."
+                            Exit Sub
 
                         Else
 
@@ -240,9 +245,12 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                 ' The assignor document is read once, from the first row, and
                                 ' reused for every detail. Dots, slashes and hyphens are removed;
                                 ' a 14-digit result counts as CNPJ and anything else as CPF.
-                                Cnpj_Cedente = Replace(.Fields("NR_CPFCNPJ_EMPRESA").Value, ".", "")
-                                Cnpj_Cedente = Replace(Cnpj_Cedente, "/", "")
-                                Cnpj_Cedente = Replace(Cnpj_Cedente, "-", "")
+                                Cnpj_Cedente = ""
+                                If .RecordCount > 0 Then
+                                    Cnpj_Cedente = Replace(.Fields("NR_CPFCNPJ_EMPRESA").Value, ".", "")
+                                    Cnpj_Cedente = Replace(Cnpj_Cedente, "/", "")
+                                    Cnpj_Cedente = Replace(Cnpj_Cedente, "-", "")
+                                End If
                                 Dim Cnpj_Cliente As String = ""
 
 
@@ -614,6 +622,8 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                         Cnpj_Cliente = Replace(.Fields("NR_CPFCNPJ_CLIENTE").Value, ".", "")
                                         Cnpj_Cliente = Replace(Cnpj_Cliente, "/", "")
                                         Cnpj_Cliente = Replace(Cnpj_Cliente, "-", "")
+                                        Endereco = ""
+                                        Bairro = ""
 
                                         '-----------------------------------------------------------------------------------------------------------------------------------------------------------------------------
                                         'endereço do sacado
@@ -692,7 +702,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                             ' Cut to 15 here and padded with spaces to 15 when
                                             ' written.
                                             Cidade = Microsoft.VisualBasic.Left(Trim(Db_Remessa.Fields("DS_CIDADE_COBRANCA").Value), 15)
-                                            Estado = Db_Remessa.Fields("DS_UF_COBRANCA").Value
+                                            Estado = Db_Remessa.Fields("DS_UF_COBRANCA").Value.ToString
                                         Else
                                             CEP = Replace(Trim(Db_Remessa.Fields("NR_CEP").Value), "-", "")
                                             CEP = Replace(CEP, ".", "")
@@ -744,7 +754,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
 
                                         'Estado
                                         '02 Posições
-                                        Remessa.Write(Estado)
+                                        Remessa.Write(String.Format("{0,-2}", Estado))
 
                                         'Nome do Sacador
                                         '30 Posições
