@@ -106,8 +106,8 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
 
                 ' Append is False, so an existing file with the chosen name is overwritten.
                 ' With ASCII encoding, any character outside ASCII is written as "?". Accents
-                ' are removed from the address parts below, but not from DS_FILIAL or
-                ' DS_ENTIDADE.
+                ' are removed from the address parts, the city and DS_ENTIDADE below, but not
+                ' from DS_FILIAL.
                 Dim obj_Writer = New StreamWriter(arq_reg.FileName, False, Encoding.ASCII)
                 Try
                     frm_Principal.st_Status.Text = "Aguarde... Pesquisando Convênio."
@@ -124,12 +124,15 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
 
                         Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst, Sql)
                         Sql = String.Empty
-                        ' With no agreement row nothing is written, but the steps after this
-                        ' With block still run: the empty file is closed, NR_REMESSA is
-                        ' advanced and the success message is shown.
+                        ' With no agreement row nothing is written: the empty file is removed
+                        ' and NR_REMESSA and the titles stay as they were.
                         If .RecordCount = 0 Then
                             MsgBox("Nenhum Boleto à Gerar.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
-
+                            .Close()
+                            obj_Writer.Close()
+                            File.Delete(arq_reg.FileName)
+                            frm_Principal.st_Status.Text = "Pronto."
+                            Exit Sub
                         Else
                             frm_Principal.st_Status.Text = "Aguarde... Exportando Cabeçalho."
 
@@ -181,14 +184,13 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                 ' The company document is read from the row data and keeps
                                 ' only its digits. For example, "12.345.678/0001-90" becomes
                                 ' "12345678000190", which is 14 digits and so gets "02".
-                                str_CNPJ_CPF = .Fields("NR_CPFCNPJ_EMPRESA").Value
-                                str_CNPJ_CPF = Replace(str_CNPJ_CPF, ".", "")
-                                str_CNPJ_CPF = Replace(str_CNPJ_CPF, "/", "")
-                                str_CNPJ_CPF = Replace(str_CNPJ_CPF, "-", "")
-
                                 Dim ls_Cedente_NAO_Restou_Nada As String = ""
 
                                 If .RecordCount > 0 Then
+                                    str_CNPJ_CPF = .Fields("NR_CPFCNPJ_EMPRESA").Value
+                                    str_CNPJ_CPF = Replace(str_CNPJ_CPF, ".", "")
+                                    str_CNPJ_CPF = Replace(str_CNPJ_CPF, "/", "")
+                                    str_CNPJ_CPF = Replace(str_CNPJ_CPF, "-", "")
 
                                     While Not .EOF
 
@@ -423,12 +425,12 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                         If Not IsDBNull(.Fields("DS_CIDADE_COBRANCA").Value) AndAlso Not IsDBNull(.Fields("NR_CEP_COBRANCA").Value) Then
                                             DS_CEP = Replace(Trim(.Fields("NR_CEP_COBRANCA").Value), "-", "")
                                             DS_CEP = Replace(DS_CEP, ".", "")
-                                            DS_Cidade = Strings.Left(Trim(.Fields("DS_CIDADE_COBRANCA").Value), 15)
+                                            DS_Cidade = Strings.Left(Trim(.Fields("DS_CIDADE_COBRANCA").Value).RemoveAcentos(), 15)
                                             DS_Estado = .Fields("DS_UF_COBRANCA").Value
                                         Else
                                             DS_CEP = Replace(Trim(.Fields("NR_CEP").Value), "-", "")
                                             DS_CEP = Replace(DS_CEP, ".", "")
-                                            DS_Cidade = Strings.Left(Trim(.Fields("DS_CIDADE").Value), 15)
+                                            DS_Cidade = Strings.Left(Trim(.Fields("DS_CIDADE").Value).RemoveAcentos(), 15)
                                             DS_Estado = .Fields("DS_UF").Value
 
                                         End If
@@ -443,10 +445,10 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
 
                                         obj_Writer.Write(ls_Cedente_NAO_Restou_Nada.PadLeft(14, "0")) 'Posição 136 a 149   Número de Inscrição (CNPJ)
                                         ' 2- 30 
-                                        If Len(.Fields("DS_ENTIDADE").Value) > 30 Then
-                                            obj_Writer.Write(Mid(.Fields("DS_ENTIDADE").Value, 1, 30)) 'Posição  150 a 179 Nome do Sacado
+                                        If Len(.Fields("DS_ENTIDADE").Value.ToString().RemoveAcentos()) > 30 Then
+                                            obj_Writer.Write(Mid(.Fields("DS_ENTIDADE").Value.ToString().RemoveAcentos(), 1, 30)) 'Posição  150 a 179 Nome do Sacado
                                         Else
-                                            obj_Writer.Write(.Fields("DS_ENTIDADE").Value & Space(30 - Len(.Fields("DS_ENTIDADE").Value))) ' Posição 150 a 179
+                                            obj_Writer.Write(.Fields("DS_ENTIDADE").Value.ToString().RemoveAcentos() & Space(30 - Len(.Fields("DS_ENTIDADE").Value.ToString().RemoveAcentos()))) ' Posição 150 a 179
                                         End If
 
                                         '==========================================================================================================================================================
@@ -568,6 +570,8 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                     ' This releases the file handle. Any lines already written stay in the
                     ' partial file, and the remittance counter is not advanced.
                     obj_Writer.Close()
+                    Fechar_Recordset(rst_Registro)
+                    Fechar_Recordset(Rst)
 
                     Call TratarException(ex, System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
                 End Try
