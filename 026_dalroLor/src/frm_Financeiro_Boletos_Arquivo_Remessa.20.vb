@@ -99,6 +99,11 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
 
                     If .RecordCount = 0 Then
                         MsgBox("Nenhum Boleto à Gerar.", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, My.Application.Info.Title)
+                        .Close()
+                        Arquivo.Close()
+                        System.IO.File.Delete(saveFileDialog1.FileName)
+                        frm_Principal.st_Status.Text = "Pronto."
+                        Exit Sub
                     Else
 
                         '* <---------   HEADER DO ARQUIVO    ------------------------
@@ -171,7 +176,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                             ' before the loop. Every detail line uses it, both for "01"/"02" and
                             ' for the 14-digit field. Dots, slashes and hyphens are stripped so
                             ' only digits are counted.
-                            St_CNPJ_Cliente = Replace(.Fields("NR_CPFCNPJ_EMPRESA").Value, ".", "") ' CNPJ de quem está emitindo
+                            St_CNPJ_Cliente = Replace(If(.RecordCount > 0, .Fields("NR_CPFCNPJ_EMPRESA").Value, ""), ".", "") ' CNPJ de quem está emitindo
                             St_CNPJ_Cliente = Replace(St_CNPJ_Cliente, "/", "")
                             St_CNPJ_Cliente = Replace(St_CNPJ_Cliente, "-", "")
                             Dim St_CNPJ_CPF_Cliente As String = "" 'CNPJ do Cedente (Contas a Receber)
@@ -380,11 +385,11 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
 
                                             Else
                                                 ' When the agreement does not generate nosso número,
-                                                ' the field is 11 zeros plus 12 blanks, 23
+                                                ' the field is 11 zeros plus 13 blanks, 24
                                                 ' characters in all. That matches the other branches
                                                 ' only when the check digit is one character.
                                                 Arquivo.Write("00000000000")
-                                                Arquivo.Write(Space(12))
+                                                Arquivo.Write(Space(13))
                                             End If
                                         End If
 
@@ -497,6 +502,8 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                         St_CNPJ_CPF_Cliente = Replace(St_CNPJ_CPF_Cliente, "-", "")
 
                                         '* Endereço
+                                        St_Logradouro = ""
+                                        St_Bairro = ""
                                         If Not IsDBNull(.Fields("DS_ENDERECO_COBRANCA").Value) Then
 
                                             If Not IsDBNull(.Fields("DS_ENDERECO_COBRANCA").Value) Then
@@ -566,12 +573,12 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                                 St_CEP = Replace(St_CEP, ".", "")
                                                 ' The city is cut to 15 characters here and padded
                                                 ' to 15 when written.
-                                                St_Cidade = Strings.Left(Strings.Trim(.Fields("DS_CIDADE_COBRANCA").Value), 15)
+                                                St_Cidade = Strings.Left(Strings.Trim(.Fields("DS_CIDADE_COBRANCA").Value).RemoveAcentos(), 15)
                                                 St_Estado = .Fields("DS_UF_COBRANCA").Value
                                         Else
                                             St_CEP = Replace(Strings.Trim(.Fields("NR_CEP").Value), "-", "")
                                             St_CEP = Replace(St_CEP, ".", "")
-                                            St_Cidade = Strings.Left(Strings.Trim(.Fields("DS_CIDADE").Value), 15)
+                                            St_Cidade = Strings.Left(Strings.Trim(.Fields("DS_CIDADE").Value).RemoveAcentos(), 15)
                                             St_Estado = .Fields("DS_UF").Value
                                         End If
 
@@ -588,10 +595,10 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                         Arquivo.Write(St_CNPJ_CPF_Cliente)
 
                                         '* Nome do Cliente
-                                        If Strings.Len(.Fields("DS_ENTIDADE").Value) > 30 Then
-                                            Arquivo.Write(Mid(.Fields("DS_ENTIDADE").Value, 1, 30))
+                                        If Strings.Len(.Fields("DS_ENTIDADE").Value.ToString().RemoveAcentos()) > 30 Then
+                                            Arquivo.Write(Mid(.Fields("DS_ENTIDADE").Value.ToString().RemoveAcentos(), 1, 30))
                                         Else
-                                            Arquivo.Write(.Fields("DS_ENTIDADE").Value & Space(30 - Strings.Len(.Fields("DS_ENTIDADE").Value)))
+                                            Arquivo.Write(.Fields("DS_ENTIDADE").Value.ToString().RemoveAcentos() & Space(30 - Strings.Len(.Fields("DS_ENTIDADE").Value.ToString().RemoveAcentos())))
                                         End If
 
                                         Arquivo.Write(Space(10))
@@ -690,6 +697,8 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                 ' Closing here releases the file handle. Whatever was written before the error
                 ' stays on disk.
                 Arquivo.Close()
+                Fechar_Recordset(rst_Parcelas)
+                Fechar_Recordset(rst)
                 Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
             End Try
 
