@@ -139,6 +139,11 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                         ' header, details or trailer are written.
                         If .RecordCount = 0 Then
                             MsgBox("Nenhum Boleto à Gerar.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                            Call .Close()
+                            sw.Close()
+                            File.Delete(sfd.FileName)
+                            frm_Principal.st_Status.Text = "Pronto."
+                            Exit Sub
                         Else
 
                             'HEADER ARQUIVO''''''''''''''''''''''''''''''''
@@ -210,7 +215,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                 Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rs_Remessa_Dados, SQL)
                                 SQL = String.Empty
 
-                                Dim Cd_EmpresaFiscal As String = Replace(Replace(Replace(rs_Remessa_Dados.Fields("NR_CPFCNPJ_EMPRESA").Value, ".", ""), "/", ""), "-", "")
+                                Dim Cd_EmpresaFiscal As String = If(.RecordCount > 0, Replace(Replace(Replace(rs_Remessa_Dados.Fields("NR_CPFCNPJ_EMPRESA").Value, ".", ""), "/", ""), "-", ""), "")
 
                                 Dim ds_local As String = ""
 
@@ -559,6 +564,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                             sw.Write("01")
                                         End If
 
+                                        ds_Endereco = ""
                                         'Ocorrência: 335 a 336 N 05: Entrada Rejeitada
                                         If Not IsDBNull(.Fields("DS_ENDERECO_COBRANCA").Value) Then
                                             If Not IsDBNull(.Fields("DS_ENDERECO_COBRANCA").Value) Then
@@ -615,11 +621,11 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                             ' Only the hyphen is removed. For example, 12345-678
                                             ' is written as 12345678.
                                             nr_cep = Replace(Trim(CStr(.Fields("NR_CEP_COBRANCA").Value)), "-", "")
-                                            ds_Cidade = Strings.Left(Trim(CStr(.Fields("DS_CIDADE_COBRANCA").Value)), 15)
+                                            ds_Cidade = Strings.Left(Trim(CStr(.Fields("DS_CIDADE_COBRANCA").Value)).RemoveAcentos(), 15)
                                             ds_UF = CStr(.Fields("DS_UF_COBRANCA").Value)
                                         Else
                                             nr_cep = Replace(Trim(CStr(.Fields("NR_CEP").Value)), "-", "")
-                                            ds_Cidade = Strings.Left(Trim(CStr(.Fields("DS_CIDADE").Value)), 15)
+                                            ds_Cidade = Strings.Left(Trim(CStr(.Fields("DS_CIDADE").Value)).RemoveAcentos(), 15)
                                             ds_UF = CStr(.Fields("DS_UF").Value)
                                         End If
 
@@ -632,10 +638,10 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
 
                                         ' The payer name is cut or right-padded to exactly 40
                                         ' characters.
-                                        If Len(.Fields("DS_ENTIDADE").Value) > 40 Then
-                                            sw.Write(Mid(CStr(.Fields("DS_ENTIDADE").Value), 1, 40))
+                                        If Len(.Fields("DS_ENTIDADE").Value.ToString().RemoveAcentos()) > 40 Then
+                                            sw.Write(Mid(.Fields("DS_ENTIDADE").Value.ToString().RemoveAcentos(), 1, 40))
                                         Else
-                                            sw.Write(.Fields("DS_ENTIDADE").Value & Space(40 - Len(.Fields("DS_ENTIDADE").Value)))
+                                            sw.Write(.Fields("DS_ENTIDADE").Value.ToString().RemoveAcentos() & Space(40 - Len(.Fields("DS_ENTIDADE").Value.ToString().RemoveAcentos())))
                                         End If
 
                                         ' The address is at most 40 characters here, so this field
@@ -712,6 +718,9 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                     ' Closing here releases the file handle. Whatever was written before the error
                     ' stays on disk under the chosen name.
                     sw.Close()
+
+                    Fechar_Recordset(rs_Remessa_Dados)
+                    Fechar_Recordset(rs_dados)
 
                     Call Trata_Erros(Excecao.Message & vbNewLine & _
                              "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
