@@ -87,6 +87,11 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
 
                     If Rst_Boleto.RecordCount = 0 Then
                         MsgBox("Nenhum Boleto à Gerar.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                        Rst_Boleto.Close()
+                        sw.Close()
+                        File.Delete(Arq_Remessa.FileName)
+                        frm_Principal.st_Status.Text = "Pronto."
+                        Exit Sub
                     Else
 
                         frm_Principal.st_Status.Text = "Aguarde... Exportando Cabeçalho."
@@ -127,9 +132,11 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
 
                         Texto_Select = String.Empty
 
-                        Dim CPF_CNPJ_EMPRESA As String
+                        Dim CPF_CNPJ_EMPRESA As String = ""
 
-                        CPF_CNPJ_EMPRESA = Replace(Rst_Arquivo_Remessa.Fields("NR_CPFCNPJ_EMPRESA").Value, ".", "")
+                        If Not Rst_Arquivo_Remessa.EOF Then
+                            CPF_CNPJ_EMPRESA = Replace(Rst_Arquivo_Remessa.Fields("NR_CPFCNPJ_EMPRESA").Value, ".", "")
+                        End If
 
                         CPF_CNPJ_EMPRESA = Replace(CPF_CNPJ_EMPRESA, "/", "")
 
@@ -341,6 +348,9 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
 
                                 Var_CPFCNPJ_Titulo = Replace(Var_CPFCNPJ_Titulo, "-", "")
 
+                                Var_Endereco = ""
+                                Var_Bairro = ""
+
 
                                 ' The billing address is used as a whole when its street is
                                 ' filled; otherwise the main address is used. Parts are joined
@@ -395,7 +405,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
 
                                     Var_CEP = Replace(Var_CEP, ".", "")
 
-                                    Var_Cidade = Strings.Left(Trim(Rst_Arquivo_Remessa.Fields("DS_CIDADE_COBRANCA").Value), 15)
+                                    Var_Cidade = Strings.Left(Trim(Rst_Arquivo_Remessa.Fields("DS_CIDADE_COBRANCA").Value).RemoveAcentos(), 15)
 
                                     Var_UF = Rst_Arquivo_Remessa.Fields("DS_UF_COBRANCA").Value
                                 Else
@@ -403,7 +413,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
 
                                     Var_CEP = Replace(Var_CEP, ".", "")
 
-                                    Var_Cidade = Strings.Left(Trim(Rst_Arquivo_Remessa.Fields("DS_CIDADE").Value), 15)
+                                    Var_Cidade = Strings.Left(Trim(Rst_Arquivo_Remessa.Fields("DS_CIDADE").Value).RemoveAcentos(), 15)
 
                                     Var_UF = Rst_Arquivo_Remessa.Fields("DS_UF").Value
                                 End If
@@ -418,10 +428,10 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                 sw.Write(Var_CPFCNPJ_Titulo)
 
                                 ' Payer name, cut or padded to exactly 30 columns.
-                                If Len(Rst_Arquivo_Remessa.Fields("DS_ENTIDADE").Value) > 30 Then
-                                    sw.Write(Mid(Rst_Arquivo_Remessa.Fields("DS_ENTIDADE").Value, 1, 30))
+                                If Len(Rst_Arquivo_Remessa.Fields("DS_ENTIDADE").Value.ToString().RemoveAcentos()) > 30 Then
+                                    sw.Write(Mid(Rst_Arquivo_Remessa.Fields("DS_ENTIDADE").Value.ToString().RemoveAcentos(), 1, 30))
                                 Else
-                                    sw.Write(Rst_Arquivo_Remessa.Fields("DS_ENTIDADE").Value & Space(30 - Len(Rst_Arquivo_Remessa.Fields("DS_ENTIDADE").Value)))
+                                    sw.Write(Rst_Arquivo_Remessa.Fields("DS_ENTIDADE").Value.ToString().RemoveAcentos() & Space(30 - Len(Rst_Arquivo_Remessa.Fields("DS_ENTIDADE").Value.ToString().RemoveAcentos())))
 
                                 End If
                                 sw.Write(Space(10))
@@ -598,6 +608,8 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                 Catch ex As Exception
 
                     sw.Close()
+                    Fechar_Recordset(Rst_Arquivo_Remessa)
+                    Fechar_Recordset(Rst_Boleto)
 
                     Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 
