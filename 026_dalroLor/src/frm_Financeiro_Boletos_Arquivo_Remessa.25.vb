@@ -89,6 +89,11 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
 
                     If Rst_Convenio.RecordCount = 0 Then
                         MsgBox("Nenhum Boleto à Gerar.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                        Rst_Convenio.Close()
+                        Arq_Saida.Close()
+                        System.IO.File.Delete(Arquivo.FileName)
+                        frm_Principal.st_Status.Text = "Pronto."
+                        Exit Sub
                     Else
 
                         frm_Principal.st_Status.Text = "Aguarde... Exportando Cabeçalho."
@@ -297,7 +302,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                             sb.Append(Rst_Convenio.Fields("NR_CONVENIO").Value)
                                             Dim nossoNumero As Object = Rst_Titulos.Fields("NR_NOSSO_NUMERO").Value
 
-                                            sb.Append(cont_documentos.ToString().PadLeft(10 - nossoNumero.ToString().Length, "0"))
+                                            sb.Append("".PadLeft(10 - nossoNumero.ToString().Length, "0"))
                                             sb.Append(nossoNumero)
                                             Arq_Saida.Write(sb.ToString().PadLeft(17, " "))
                                             Arq_Saida.Write(Space(3))
@@ -323,6 +328,8 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                             Arq_Saida.Write(1)
                                         ElseIf Rst_Convenio.Fields("NR_CARTEIRA").Value = 17 Then
                                             Arq_Saida.Write(7)
+                                        Else
+                                            Arq_Saida.Write(1)
                                         End If
                                     ElseIf ((NrCarteira = 17) And (Rst_Convenio.Fields("NR_MODALIDADE_COBRANCA").Value = 3)) Then
                                         Arq_Saida.Write(Rst_Convenio.Fields("NR_MODALIDADE_COBRANCA").Value)
@@ -365,11 +372,10 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                     Arq_Saida.Write("00000000") 'Data de Juros
                                     Arq_Saida.Write("000000000000000") 'Valor de Juros de 1 dia
 
-                                    ' valor_Desconto is an Integer, so the product is rounded on
-                                    ' assignment. It is only compared with zero to choose the
-                                    ' discount code. Parcel 8.00 at 5% gives 0.40, which rounds to
-                                    ' 0, so code "0" is written.
-                                    Dim valor_Desconto As Integer = 0
+                                    ' valor_Desconto keeps the fractional product. It is only
+                                    ' compared with zero to choose the discount code. Parcel 8.00
+                                    ' at 5% gives 0.40, so a discount code is written.
+                                    Dim valor_Desconto As Double = 0
                                     If Rst_Titulos.Fields("PR_DESC_BOLETO_ENTIDADE").Value > 0 Then
                                         valor_Desconto = Rst_Titulos.Fields("VL_PARCELA").Value * (Rst_Titulos.Fields("PR_DESC_BOLETO_ENTIDADE").Value / 100) ' VALOR
                                     Else
@@ -490,6 +496,8 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                             Arq_Saida.Write(1)
                                         ElseIf Rst_Convenio.Fields("NR_CARTEIRA").Value = 17 Then
                                             Arq_Saida.Write(7)
+                                        Else
+                                            Arq_Saida.Write(1)
                                         End If
                                     ElseIf ((NrCarteira = 17) And (Rst_Convenio.Fields("NR_MODALIDADE_COBRANCA").Value = 3)) Then
                                         Arq_Saida.Write(Rst_Convenio.Fields("NR_MODALIDADE_COBRANCA").Value)
@@ -531,7 +539,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                     ' times cod_Juros 2 gives 400, which reads as 4,00 with two
                                     ' implied decimals.
                                     Arq_Saida.Write(Format(Rst_Titulos.Fields("VL_SALDO").Value * CDbl(cod_Juros), "000000000000000")) ' Valor de Juros
-                                    Dim valor_Desconto As Integer = 0
+                                    Dim valor_Desconto As Double = 0
                                     If Rst_Titulos.Fields("PR_DESC_BOLETO_ENTIDADE").Value > 0 Then
                                         valor_Desconto = Rst_Titulos.Fields("VL_PARCELA").Value * (Rst_Titulos.Fields("PR_DESC_BOLETO_ENTIDADE").Value / 100) ' VALOR
                                     Else
@@ -616,7 +624,9 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                 End If
 
                                 Arq_Saida.Write(cpf_cnpj_Cliente.PadLeft(15, "0")) ' Número de Inscrição do Pagador
-                                Arq_Saida.Write(String.Format("{0,-40}", Mid(Rst_Titulos.Fields("DS_ENTIDADE").Value, 1, 40))) ' Nome do Pagador
+                                Arq_Saida.Write(String.Format("{0,-40}", Mid(Rst_Titulos.Fields("DS_ENTIDADE").Value.ToString().RemoveAcentos(), 1, 40))) ' Nome do Pagador
+                                endereco = ""
+                                arquivoQuatroPS = ""
                                 ' Endereco do Cliente ou SAC
                                 If Not IsDBNull(Rst_Titulos.Fields("DS_ENDERECO_COBRANCA").Value) Then
                                     If Not IsDBNull(Rst_Titulos.Fields("DS_ENDERECO_COBRANCA").Value) Then
@@ -680,12 +690,12 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                 If Not IsDBNull(Rst_Titulos.Fields("DS_CIDADE_COBRANCA").Value) AndAlso Not IsDBNull(Rst_Titulos.Fields("NR_CEP_COBRANCA").Value) Then
                                     cep_Cliente = Replace(Trim(Rst_Titulos.Fields("NR_CEP_COBRANCA").Value), "-", "")
                                     cep_Cliente = Replace(cep_Cliente, ".", "")
-                                    cidade_Cliente = Strings.Left(Trim(Rst_Titulos.Fields("DS_CIDADE_COBRANCA").Value), 15)
+                                    cidade_Cliente = Strings.Left(Trim(Rst_Titulos.Fields("DS_CIDADE_COBRANCA").Value).RemoveAcentos(), 15)
                                     uf_Cliente = Rst_Titulos.Fields("DS_UF_COBRANCA").Value
                                 Else
                                     cep_Cliente = Replace(Trim(Rst_Titulos.Fields("NR_CEP").Value), "-", "")
                                     cep_Cliente = Replace(cep_Cliente, ".", "")
-                                    cidade_Cliente = Strings.Left(Trim(Rst_Titulos.Fields("DS_CIDADE").Value), 15)
+                                    cidade_Cliente = Strings.Left(Trim(Rst_Titulos.Fields("DS_CIDADE").Value).RemoveAcentos(), 15)
                                     uf_Cliente = Rst_Titulos.Fields("DS_UF").Value
                                 End If
 
@@ -770,11 +780,10 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                 If conv.MostrarValorMulta = 0 Then
                                     Arq_Saida.Write(Rst_Titulos.Fields("PR_MULTA_BOLETO").Value.ToString().RemoveCaracteresDeNumeros().PadLeft(15, "0")) ' Multa cadastro Convenio
                                 Else
-                                    ' The fixed fine is the parcel value times the percentage
-                                    ' rounded to a whole number, divided by 100, to 2 decimals.
-                                    ' Parcel 350.00 at 2 gives 7.00. Convert.ToInt32 rounds 2.5 to
-                                    ' 2.
-                                    Arq_Saida.Write(Math.Round(Decimal.Divide(Decimal.Multiply(Convert.ToDecimal(Rst_Titulos.Fields("VL_PARCELA").Value), Convert.ToInt32(Rst_Titulos.Fields("PR_MULTA_BOLETO").Value)), 100), 2).ToString().RemoveCaracteresDeNumeros().PadLeft(15, "0"))
+                                    ' The fixed fine is the parcel value times the percentage,
+                                    ' divided by 100, to 2 decimals.
+                                    ' Parcel 350.00 at 2 gives 7.00.
+                                    Arq_Saida.Write(Math.Round(Decimal.Divide(Decimal.Multiply(Convert.ToDecimal(Rst_Titulos.Fields("VL_PARCELA").Value), Convert.ToDecimal(Rst_Titulos.Fields("PR_MULTA_BOLETO").Value)), 100), 2).ToString().RemoveCaracteresDeNumeros().PadLeft(15, "0"))
                                 End If
 
                                 '***************************************************************************************************
@@ -821,7 +830,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                         ' slip plus the batch header and this trailer. For 4 slips that is 12 + 2
                         ' = 14, written as "000014".
                         Arq_Saida.Write(Format((cont_documentos + Qtd_Registro + Qtde_Codigo_Desconto + 1 + 1), "000000")) 'Qtde Registros no Lote
-                        Arq_Saida.Write("000002") 'Qtde Títulos em Cobrança
+                        Arq_Saida.Write(Format(cont_documentos, "000000")) 'Qtde Títulos em Cobrança
                         Arq_Saida.Write("00000000000000000") 'Valor Total dos Títulos em Cobrança
                         Arq_Saida.Write("000000")
                         Arq_Saida.Write("00000000000000000")
@@ -868,6 +877,8 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                     ' The partial file stays on disk. The sequence number and slip status are left
                     ' unchanged.
                     Arq_Saida.Close()
+                    Fechar_Recordset(Rst_Titulos)
+                    Fechar_Recordset(Rst_Convenio)
                     Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
                 End Try
             End If
