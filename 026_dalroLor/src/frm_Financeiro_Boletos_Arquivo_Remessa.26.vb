@@ -50,6 +50,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
             End If
         Catch ex As Exception
             Trata_Erros(String.Format("{0}{1}Natureza do Evento: {2}", ex.Message, vbCrLf, Reflection.MethodBase.GetCurrentMethod.Name), Me.Name, Nothing)
+            Return True
         End Try
     End Function
 
