@@ -76,6 +76,11 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                         Msql = String.Empty
                         If .RecordCount = 0 Then
                             MsgBox("Nenhum Boleto à Gerar.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                            .Close()
+                            Arquivo.Close()
+                            File.Delete(Arq_Remessa.FileName)
+                            frm_Principal.st_Status.Text = "Pronto."
+                            Exit Sub
                         Else
                             frm_Principal.st_Status.Text = "Aguarde... Exportando Cabeçalho."
                             Application.DoEvents()
@@ -127,9 +132,11 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                 ' row, with its punctuation stripped. "12.345.678/0001-90" becomes
                                 ' "12345678000190". Its length of 14 then selects type "02" in
                                 ' each detail record, and any other length selects "01".
-                                Nr_Codigo_Sacado = Replace(.Fields("NR_CPFCNPJ_EMPRESA").Value, ".", "")
-                                Nr_Codigo_Sacado = Replace(Nr_Codigo_Sacado, "/", "")
-                                Nr_Codigo_Sacado = Replace(Nr_Codigo_Sacado, "-", "")
+                                If .RecordCount > 0 Then
+                                    Nr_Codigo_Sacado = Replace(.Fields("NR_CPFCNPJ_EMPRESA").Value, ".", "")
+                                    Nr_Codigo_Sacado = Replace(Nr_Codigo_Sacado, "/", "")
+                                    Nr_Codigo_Sacado = Replace(Nr_Codigo_Sacado, "-", "")
+                                End If
                                 Dim Nr_Codigo_Cliente As String = ""
                                 If .RecordCount > 0 Then
                                     Dim x_NossoNumeroInteiro As String
@@ -371,6 +378,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                                 .Fields("DS_BAIRRO_COBRANCA").Value.ToString().Trim().RemoveAcentos()
                                             End If
                                         Else
+                                            Ds_EnderecoCobrancaSacado = String.Empty
                                             If Not IsDBNull(.Fields("DS_ENDERECO").Value) Then
                                                 Ds_EnderecoCobrancaSacado = .Fields("DS_ENDERECO").Value.ToString().Trim().RemoveAcentos()
                                             End If
@@ -404,7 +412,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                                 Nr_CepCobrancaSacado = Replace(Trim(.Fields("NR_CEP").Value), "-", "")
                                             End If
                                             Nr_CepCobrancaSacado = Replace(Nr_CepCobrancaSacado, ".", "")
-                                            Nm_CidadeCobrancaSacado = Strings.Left(Trim(.Fields("DS_CIDADE_COBRANCA").Value), 15)
+                                            Nm_CidadeCobrancaSacado = Strings.Left(Trim(.Fields("DS_CIDADE_COBRANCA").Value).RemoveAcentos(), 15)
                                             If Not IsDBNull(.Fields("DS_UF_COBRANCA").Value) Then
                                                 Ds_EstadoCobrancaSacado = .Fields("DS_UF_COBRANCA").Value
                                             Else
@@ -413,7 +421,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                         Else
                                             Nr_CepCobrancaSacado = Replace(Trim(.Fields("NR_CEP").Value), "-", "")
                                             Nr_CepCobrancaSacado = Replace(Nr_CepCobrancaSacado, ".", "")
-                                            Nm_CidadeCobrancaSacado = Strings.Left(Trim(.Fields("DS_CIDADE").Value),
+                                            Nm_CidadeCobrancaSacado = Strings.Left(Trim(.Fields("DS_CIDADE").Value).RemoveAcentos(),
                                                                             15)
                                             Ds_EstadoCobrancaSacado = .Fields("DS_UF").Value
                                         End If
@@ -454,10 +462,10 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                         Arquivo.Write(Nr_Codigo_Cliente)
                                         ' The payer name is cut or padded to exactly 37
                                         ' characters.
-                                        If Len(.Fields("DS_ENTIDADE").Value) > 37 Then
-                                            Arquivo.Write(Mid(.Fields("DS_ENTIDADE").Value, 1, 37))
+                                        If Len(.Fields("DS_ENTIDADE").Value.ToString().RemoveAcentos()) > 37 Then
+                                            Arquivo.Write(Mid(.Fields("DS_ENTIDADE").Value.ToString().RemoveAcentos(), 1, 37))
                                         Else
-                                            Arquivo.Write(.Fields("DS_ENTIDADE").Value & Space(37 - Len(.Fields("DS_ENTIDADE").Value)))
+                                            Arquivo.Write(.Fields("DS_ENTIDADE").Value.ToString().RemoveAcentos() & Space(37 - Len(.Fields("DS_ENTIDADE").Value.ToString().RemoveAcentos())))
                                         End If
                                         Arquivo.Write(Space(3))
                                         Arquivo.Write(String.Format("{0,-39}", Mid(Ds_EnderecoCobrancaSacado, 1, 39)))
@@ -552,6 +560,8 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                     ' The writer is closed here as well, so the file handle is released. Whatever
                     ' was already written stays in the file.
                     Arquivo.Close()
+                    Fechar_Recordset(Rst_Itens)
+                    Fechar_Recordset(Rst)
                     Call Trata_Erros(ex.Message & vbNewLine &
                                      "Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
                 End Try
