@@ -71,8 +71,8 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
         If (Arquivo_Gerado.ShowDialog = Windows.Forms.DialogResult.OK) AndAlso Trim(Arquivo_Gerado.FileName) <> "" Then
             ' False overwrites any file with the chosen name. The ASCII encoding writes one byte
             ' per character and turns any character outside ASCII into '?', so column widths hold.
-            ' Address parts pass through RemoveAcentos first; the other text fields are written as
-            ' read.
+            ' Address parts, the payer name and the city pass through RemoveAcentos first; the
+            ' other text fields are written as read.
             Dim Aquivo_Gerado_txt = New StreamWriter(Arquivo_Gerado.FileName, False, System.Text.Encoding.ASCII)
             Try
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Convênio."
@@ -86,11 +86,15 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                     Call Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rsConvenio, ds_Sql)
                     ds_Sql = String.Empty
 
-                    ' With no agreement row, a message is shown and no header, details or trailer
-                    ' are written. The file is already open, so it stays empty, while the counter
-                    ' update and Atualiza_Titulos_Gerados below still run.
+                    ' With no agreement row, a message is shown, the empty file is removed and the
+                    ' counter and the titles stay as they were.
                     If .RecordCount = 0 Then
                         MsgBox("Nenhum Boleto à Gerar.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                        .Close()
+                        Aquivo_Gerado_txt.Close()
+                        File.Delete(Arquivo_Gerado.FileName)
+                        frm_Principal.st_Status.Text = "Pronto."
+                        Exit Sub
                     Else
                         frm_Principal.st_Status.Text = "Aguarde... Exportando Cabeçalho."
                         Application.DoEvents()
@@ -353,7 +357,6 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                         Aquivo_Gerado_txt.Write("0000000000000")
                                         Aquivo_Gerado_txt.Write("0000000000000")
                                         Aquivo_Gerado_txt.Write("0000000000000")
-                                        Aquivo_Gerado_txt.Write("0000000000000")
                                     End If
 
                                     X_Cgc_Cpf_Cliente = Replace(rsTitulosGerados_Detalhe.Fields("NR_CPFCNPJ_CLIENTE").Value, ".", "")
@@ -372,7 +375,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                     X_Cgc_Cpf_Cliente = X_Cgc_Cpf_Cliente.PadLeft(14, "0"c)
 
                                     Aquivo_Gerado_txt.Write(X_Cgc_Cpf_Cliente.PadLeft(14, "0"c))
-                                    Aquivo_Gerado_txt.Write(String.Format("{0,-40}", Mid(rsTitulosGerados_Detalhe.Fields("DS_ENTIDADE").Value, 1, 40)))
+                                    Aquivo_Gerado_txt.Write(String.Format("{0,-40}", Mid(rsTitulosGerados_Detalhe.Fields("DS_ENTIDADE").Value.ToString().RemoveAcentos(), 1, 40)))
                                     ' The billing address is used only when its street field is
                                     ' not null; otherwise every part comes from the main address.
                                     ' Parts are joined with single spaces and cut or padded to 52
@@ -399,6 +402,8 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                     Else
                                         If Not IsDBNull(rsTitulosGerados_Detalhe.Fields("DS_ENDERECO").Value) Then
                                             X_Endereco = RemoveAcentos(rsTitulosGerados_Detalhe.Fields("DS_ENDERECO").Value.ToString.Trim)
+                                        Else
+                                            X_Endereco = ""
                                         End If
                                         If Not IsDBNull(rsTitulosGerados_Detalhe.Fields("NR_NUMERO").Value) Then
                                             X_Endereco = X_Endereco & " " & rsTitulosGerados_Detalhe.Fields("NR_NUMERO").Value
@@ -422,11 +427,11 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                     If Not IsDBNull(rsTitulosGerados_Detalhe.Fields("DS_CIDADE_COBRANCA").Value) AndAlso _
                                        Not IsDBNull(rsTitulosGerados_Detalhe.Fields("NR_CEP_COBRANCA").Value) Then
                                         X_CEP = Replace(Trim(rsTitulosGerados_Detalhe.Fields("NR_CEP_COBRANCA").Value), "-", "")
-                                        X_Cidade = Strings.Left(Trim(rsTitulosGerados_Detalhe.Fields("DS_CIDADE_COBRANCA").Value), 15)
+                                        X_Cidade = Strings.Left(Trim(rsTitulosGerados_Detalhe.Fields("DS_CIDADE_COBRANCA").Value).RemoveAcentos(), 15)
                                         X_UF = rsTitulosGerados_Detalhe.Fields("DS_UF_COBRANCA").Value
                                     Else
                                         X_CEP = Replace(Trim(rsTitulosGerados_Detalhe.Fields("NR_CEP").Value), "-", "")
-                                        X_Cidade = Strings.Left(Trim(rsTitulosGerados_Detalhe.Fields("DS_CIDADE").Value), 15)
+                                        X_Cidade = Strings.Left(Trim(rsTitulosGerados_Detalhe.Fields("DS_CIDADE").Value).RemoveAcentos(), 15)
                                         X_UF = rsTitulosGerados_Detalhe.Fields("DS_UF").Value
                                     End If
                                     ' The CEP is written with no padding, so its width is whatever
