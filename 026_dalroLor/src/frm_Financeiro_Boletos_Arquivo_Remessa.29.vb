@@ -130,6 +130,11 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
 
                         If .RecordCount = 0 Then
                             MsgBox("Nenhum Boleto à Gerar.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                            .Close()
+                            s_Arquivo.Close()
+                            File.Delete(d_Arquivo.FileName)
+                            frm_Principal.st_Status.Text = "Pronto."
+                            Exit Sub
                         Else
                         '
                         ' GRAVAR HEADER
@@ -475,6 +480,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                         s_Arquivo.Write("01")
                                     End If
                                     '
+                                    ds_Endereco = ""
                                     If Not IsDBNull(rx_Convenio!DS_ENDERECO_COBRANCA.Value) Then
                                         '
                                         If Not IsDBNull(rx_Convenio!DS_ENDERECO_COBRANCA.Value) Then
@@ -554,9 +560,9 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                     If Len(!DS_ENTIDADE.Value) > 40 Then
                                         ' The payer name is cut or space-padded to exactly 40
                                         ' columns (235–274).
-                                        s_Arquivo.Write(Mid(!DS_ENTIDADE.Value, 1, 40))
+                                        s_Arquivo.Write(Mid(!DS_ENTIDADE.Value.ToString().RemoveAcentos(), 1, 40))
                                     Else
-                                        s_Arquivo.Write(!DS_ENTIDADE.Value & Space(40 - Len(!DS_ENTIDADE.Value)))
+                                        s_Arquivo.Write(!DS_ENTIDADE.Value.ToString().RemoveAcentos() & Space(40 - Len(!DS_ENTIDADE.Value)))
                                     End If
                                     ' Endereço
                                     s_Arquivo.Write($"{Mid(ds_Endereco, 1, 40),-40}")
@@ -590,7 +596,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                         s_Arquivo.Write(Format(CInt(rx_Convenio.Fields("NR_DOCUMENTO").Value), "000000000"))
                                         s_Arquivo.Write(Format(CDbl(rx_Convenio.Fields("VL_NOTA").Value.ToString.Replace(",", "")), "0000000000000"))
                                         If Not IsDBNull(rx_Convenio.Fields("DS_EMAIL").Value) Then
-                                            s_Arquivo.Write(Mid(rx_Convenio.Fields("DS_EMAIL").Value.ToString.Replace(";", ""), 1, 69) + vbNewLine)
+                                            s_Arquivo.Write($"{Mid(rx_Convenio.Fields("DS_EMAIL").Value.ToString.Replace(";", ""), 1, 69),-69}" + vbNewLine)
                                         Else
                                             s_Arquivo.Write(Space(69) + vbNewLine)
                                         End If
