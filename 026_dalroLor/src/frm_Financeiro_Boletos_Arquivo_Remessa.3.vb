@@ -150,15 +150,17 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                             Application.DoEvents()
 
                             ' Each entity's balance is written onto its remittance rows. The
-                            ' update filters by CD_ENTIDADE only, so it reaches that entity's rows
-                            ' for every user. The decimal comma is turned into a point for the SQL
+                            ' update filters by CD_ENTIDADE and CD_USUARIO, so it reaches only this
+                            ' user's rows for that entity. The decimal comma is turned into a point for the SQL
                             ' literal, e.g. 380,5 becomes 380.5.
                             ConexaoBd.CnBanco.Execute("UPDATE DBO.TMP_FINANCEIRO_BOLETOS_REMESSA SET VL_ADIANTAMENTO = " & _
                                                             Replace(CDbl(Vl_Saldo_Pagamento), ",", ".") & " WHERE CD_ENTIDADE = " & _
-                                                            rsTitulos.Fields("CD_ENTIDADE").Value)
+                                                            rsTitulos.Fields("CD_ENTIDADE").Value & " AND CD_USUARIO = " & Codigo_Usuario)
                         End With
                         .MoveNext()
                     Loop
+                    Fechar_Recordset(rsAdiantamento)
+                    rsAdiantamento = Nothing
                 End If
                 .Close()
                 rsTitulos = Nothing
