@@ -100,10 +100,15 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                     Procedures.Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Reg, SQL)
                     SQL = String.Empty
 
-                    ' With no agreement row, no header or detail is written, but execution still
-                    ' continues past this block.
+                    ' With no agreement row, no header or detail is written; the empty file is
+                    ' removed and the routine ends here.
                     If .RecordCount = 0 Then
                         MsgBox("Nenhum Boleto à Gerar.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                        .Close()
+                        Janela.Close()
+                        File.Delete(sr.FileName)
+                        frm_Principal.st_Status.Text = "Pronto."
+                        Exit Sub
                     Else
 
                         'HEADER
@@ -122,9 +127,9 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
 
                         ' The branch name is cut or space-padded to exactly 30 characters.
                         If Len(Reg("DS_FILIAL").Value) > 30 Then
-                            Janela.Write(Mid(Reg("DS_FILIAL").Value, 1, 30))
+                            Janela.Write(Mid(MetodosExtensao.RemoveAcentos(Reg("DS_FILIAL").Value.ToString), 1, 30))
                         Else
-                            Janela.Write(Reg("DS_FILIAL").Value & Space(30 - Len(Reg("DS_FILIAL").Value)))
+                            Janela.Write(MetodosExtensao.RemoveAcentos(Reg("DS_FILIAL").Value.ToString) & Space(30 - Len(Reg("DS_FILIAL").Value)))
                         End If
 
                         Janela.Write(String.Format("{0,-18}", "756BANCOOB"))
@@ -167,14 +172,15 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                             Procedures.Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, TMP_Consulta, SQL)
                             SQL = String.Empty
 
-                            Dim Codigo_Cedente As String = Replace(Replace(Replace(.Fields("NR_CPFCNPJ_EMPRESA").Value, ".", ""), "/", ""), "-", "")
+                            Dim Codigo_Cedente As String = If(.RecordCount > 0, Replace(Replace(Replace(.Fields("NR_CPFCNPJ_EMPRESA").Value, ".", ""), "/", ""), "-", ""), "")
                             Dim NR_CPFCNPJ_CLIENTE As String = ""
 
-                            ' Fine, interest, protest days and discount days are taken from the
-                            ' first pending row only and reused for every detail. A value above
+                            ' Fine, interest, protest days and discount days are taken from each
+                            ' pending row for its own detail. A value above
                             ' zero on that row wins; zero or negative falls back to the agreement
                             ' default. CDbl throws if the row field is DBNull.
                             If .RecordCount > 0 Then
+                                Do Until .EOF
 
                                 'CALCULOS PARCELA    
                                 'MULTA
@@ -204,7 +210,6 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                 End If
 
                                 'DETALHE
-                                Do Until .EOF
 
                                     'CALCULOS PARCELA
                                     If .Fields("X_GERAR_OCORRENCIA_BAIXA").Value = "1" Or .Fields("X_GERAR_OCORRENCIA_ALTERACAO_VENCIMENTO").Value = "1" Then
@@ -531,9 +536,9 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
 
                                     'NOME SACADO
                                     If Len(.Fields("DS_ENTIDADE").Value) > 40 Then
-                                        Janela.Write(Mid(.Fields("DS_ENTIDADE").Value, 1, 40))
+                                        Janela.Write(Mid(MetodosExtensao.RemoveAcentos(.Fields("DS_ENTIDADE").Value.ToString), 1, 40))
                                     Else
-                                        Janela.Write(.Fields("DS_ENTIDADE").Value & Space(40 - Len(.Fields("DS_ENTIDADE").Value)))
+                                        Janela.Write(MetodosExtensao.RemoveAcentos(.Fields("DS_ENTIDADE").Value.ToString) & Space(40 - Len(.Fields("DS_ENTIDADE").Value)))
                                     End If
 
                                     'ENDERECO 
@@ -566,7 +571,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                         End If
 
                                         'NOME DO AVALISTA
-                                        Janela.Write(String.Format("{0,-43}", Mid(.Fields("DS_AVALISTA").Value, 1, 43)))
+                                        Janela.Write(String.Format("{0,-43}", Mid(MetodosExtensao.RemoveAcentos(.Fields("DS_AVALISTA").Value.ToString), 1, 43)))
                                     Else
                                         ' Without a guarantor, blanks and "00" keep the same 14 +
                                         ' 2 + 43 characters as the guarantor block.
