@@ -114,6 +114,10 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                         ' behind.
                         If .RecordCount = 0 Then
                             MsgBox("Nenhum Boleto à Gerar.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                            .Close()
+                            mostrador_Remessa.Close()
+                            frm_Principal.st_Status.Text = "Pronto."
+                            Exit Sub
 
                         Else
                             frm_Principal.st_Status.Text = "Aguarde... Exportando Cabeçalho."
@@ -189,7 +193,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                 ' becomes 14 digits and selects type "02". Any other length, such
                                 ' as an 11-digit CPF, selects "01". PadLeft then fills to 14 with
                                 ' zeros.
-                                Dim ds_NR_CPFCNPJ_EMPRESA As String = Replace(!NR_CPFCNPJ_EMPRESA, ".", "")
+                                Dim ds_NR_CPFCNPJ_EMPRESA As String = If(.RecordCount > 0, Replace(!NR_CPFCNPJ_EMPRESA, ".", ""), "")
                                 ds_NR_CPFCNPJ_EMPRESA = Replace(ds_NR_CPFCNPJ_EMPRESA, "/", "")
                                 ds_NR_CPFCNPJ_EMPRESA = Replace(ds_NR_CPFCNPJ_EMPRESA, "-", "")
 
@@ -239,7 +243,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                             mostrador_Remessa.Write(Format(CDbl(rst_Titulos!NR_AGENCIA), "0000"))   'Pos 018-041
                                             mostrador_Remessa.Write("000")
                                             mostrador_Remessa.Write("00000000")
-                                            mostrador_Remessa.Write("000000000000000")
+                                            mostrador_Remessa.Write("0")
                                             mostrador_Remessa.Write(Space(2))
                                             mostrador_Remessa.Write("00")
                                             mostrador_Remessa.Write("  000000000000" & Space(11))
@@ -438,6 +442,8 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                         ' district. Otherwise the main address is used, and its
                                         ' district is also appended to the street line. The street
                                         ' line is cut to 40 characters afterwards.
+                                        ds_Endereco = ""
+                                        ds_Bairro = ""
                                         If Not IsDBNull(!DS_ENDERECO_COBRANCA) Then
                                             If Not IsDBNull(!DS_ENDERECO_COBRANCA) Then
                                                 ds_Endereco = !DS_ENDERECO_COBRANCA.ToString.Trim.RemoveAcentos()
@@ -481,12 +487,12 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                         If Not IsDBNull(!DS_CIDADE_COBRANCA) AndAlso Not IsDBNull(!NR_CEP_COBRANCA) Then
                                             nr_Cep = Replace(Trim(!NR_CEP_COBRANCA), "-", "")
                                             nr_Cep = Replace(nr_Cep, ".", "")
-                                            ds_Cidade = Strings.Left(Trim(!DS_CIDADE_COBRANCA), 15)
+                                            ds_Cidade = Strings.Left(Trim(!DS_CIDADE_COBRANCA).RemoveAcentos(), 15)
                                             ds_UF = !DS_UF_COBRANCA
                                         Else
                                             nr_Cep = Replace(Trim(!NR_CEP), "-", "")
                                             nr_Cep = Replace(nr_Cep, ".", "")
-                                            ds_Cidade = Strings.Left(Trim(!DS_CIDADE), 15)
+                                            ds_Cidade = Strings.Left(Trim(!DS_CIDADE).RemoveAcentos(), 15)
                                             ds_UF = !DS_UF
                                         End If
                                         ds_NR_CNPJ_CLIENTE = ds_NR_CNPJ_CLIENTE.PadLeft(14, "0"c)
