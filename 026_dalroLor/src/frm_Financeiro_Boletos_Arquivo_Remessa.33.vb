@@ -112,6 +112,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
             ' content and does not raise NR_REMESSA.
             If cmd_Remessa.RecordCount = 0 Then
                 MsgBox("Nenhum Boleto à Gerar.", 48, My.Application.Info.Title)
+                cmd_Remessa.Close()
                 oArquivo.Close()
                 Exit Sub
             End If
@@ -238,15 +239,15 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
             Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, , cmd2_Remessa, SQL_Remessa)
             SQL_Remessa = String.Empty
 
-            stInscricao = Replace(cmd2_Remessa.Fields("NR_CPFCNPJ_EMPRESA").Value, ".", "")
-            stInscricao = Replace(stInscricao, "/", "")
-            stInscricao = Replace(stInscricao, "-", "")
-
             Dim st_Efeito As String = ""
 
             ' With no pending bills only the headers and trailer are written, and NR_REMESSA is
             ' still raised afterwards.
             If cmd2_Remessa.RecordCount > 0 Then
+
+                stInscricao = Replace(cmd2_Remessa.Fields("NR_CPFCNPJ_EMPRESA").Value, ".", "")
+                stInscricao = Replace(stInscricao, "/", "")
+                stInscricao = Replace(stInscricao, "-", "")
 
                 While Not cmd2_Remessa.EOF
                     ' Either flag at "1" sends the bill down the write-off / due-date-change path;
@@ -259,13 +260,14 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                         oArquivo.Write("104") 'Codigo Bco
                         oArquivo.Write(Format(CDbl(cmd_Remessa.Fields("NR_REMESSA").Value) + 1, "0000")) '4 Caracteres
                         oArquivo.Write("3") '1 Caracter - Tipo Registro = DETALHE
-                        oArquivo.Write(Format(CDbl(cmd_Remessa.Fields("NR_REMESSA").Value) + 1, "00000")) '5 Caracteres do Lote
+                        oArquivo.Write(Format(n_Cont - 1, "00000")) '5 Caracteres Sequencial no Lote
                         oArquivo.Write("P") '1 Caracter - esta fixo aqui
                         oArquivo.Write(Space(1)) 'Corresponde ao Codigo do Movimento - ESPACO
 
                         ' Each flag holds the text "1" or "0"; CBool turns "1" into True and "0"
                         ' into False before the call.
-                        oArquivo.Write(GetCodigoOcorrencia(CBool(cmd2_Remessa.Fields("X_GERAR_OCORRENCIA_BAIXA").Value), cmd2_Remessa.Fields("NR_CONVENIO").Value))
+                        st_Efeito = CStr(GetCodigoOcorrencia(CBool(cmd2_Remessa.Fields("X_GERAR_OCORRENCIA_BAIXA").Value), cmd2_Remessa.Fields("NR_CONVENIO").Value))
+                        oArquivo.Write(st_Efeito)
 
                         oArquivo.Write(Format(CDbl(cmd_Remessa.Fields("NR_AGENCIA").Value), "00000")) '5 Caracteres com DV ACRESCIDO AG INFORMADA
                         oArquivo.Write(cmd_Remessa.Fields("NR_AGENCIA_DV").Value) '1 Caracter - ESTA NAO PRECISA INFORMAR NO ARQUIVO
@@ -337,10 +339,11 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                         oArquivo.Write("104") 'Codigo Bco
                         oArquivo.Write(Format(CDbl(cmd_Remessa.Fields("NR_REMESSA").Value) + 1, "0000")) '4 Caracteres
                         oArquivo.Write("3") '1 Caracter - Tipo Registro = DETALHE
-                        oArquivo.Write(Format(CDbl(cmd_Remessa.Fields("NR_REMESSA").Value) + 1, "00000")) '5 Caracteres do Lote
+                        oArquivo.Write(Format(n_Cont - 1, "00000")) '5 Caracteres Sequencial no Lote
                         oArquivo.Write("P") '1 Caracter - esta fixo aqui
                         oArquivo.Write(Space(1)) 'Corresponde ao Codigo do Movimento - ESPACO
-                        oArquivo.Write(Format(CDbl(cmd_Remessa.Fields("CD_COMANDO").Value), "00")) 'Comando Incluir Boleto
+                        st_Efeito = Format(CDbl(cmd_Remessa.Fields("CD_COMANDO").Value), "00")
+                        oArquivo.Write(st_Efeito) 'Comando Incluir Boleto
                         oArquivo.Write(Format(CDbl(cmd_Remessa.Fields("NR_AGENCIA").Value), "00000")) '5 Caracteres com DV ACRESCIDO AG INFORMADA
                         oArquivo.Write(cmd_Remessa.Fields("NR_AGENCIA_DV").Value) '1 Caracter - ESTA NAO PRECISA INFORMAR NO ARQUIVO
                         oArquivo.Write(Format(CDbl(cmd_Remessa.Fields("NR_CONVENIO").Value), "000000")) '6
@@ -406,18 +409,20 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
 
                     End If
 
+                    n_Cont = n_Cont + 1 'Incrementa + 1 - CADA SEGMENTO P
+
                     '' SEGMENTO Q --- Detalhe1O Arquivo Remessa Registro de Cliente
                     '---------------------------------------------------------------------------------------------
 
                     oArquivo.Write("104") 'Codigo Bco
                     oArquivo.Write(Format(CDbl(cmd_Remessa.Fields("NR_REMESSA").Value) + 1, "0000")) '4 Caracteres
                     oArquivo.Write("3") '1 Caracter - Tipo Registro = DETALHE
-                    oArquivo.Write(Format(CDbl(cmd_Remessa.Fields("NR_REMESSA").Value) + 1, "00000")) '5 Caracteres do Lote
+                    oArquivo.Write(Format(n_Cont - 1, "00000")) '5 Caracteres Sequencial no Lote
                     oArquivo.Write("Q") '1 Caracter - esta fixo aqui
                     oArquivo.Write(Space(1)) 'Corresponde ao Codigo do Movimento - ESPACO
                     ' A Q record follows every P record, whichever kind of P was written, so each
                     ' bill occupies two lines.
-                    oArquivo.Write(Format(CDbl(cmd_Remessa.Fields("CD_COMANDO").Value), "00")) 'Comando 1 Incluir Boleto
+                    oArquivo.Write(st_Efeito) 'Comando 1 Incluir Boleto
 
                     Dim st_CNPJ_Cliente As String = Replace(cmd2_Remessa.Fields("NR_CPFCNPJ_CLIENTE").Value, ".", "")
                     st_CNPJ_Cliente = Replace(st_CNPJ_Cliente, "/", "")
@@ -435,9 +440,9 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                     oArquivo.Write(st_CNPJ_Cliente) 'ESP.CPF/CNPJ 9 Caracteres Incluindo Filiacao 14 Caracteres
                     ' Payer name is cut or padded to exactly 40 characters.
                     If Len(cmd2_Remessa.Fields("DS_ENTIDADE").Value) > 40 Then
-                        oArquivo.Write(Mid(CStr(cmd2_Remessa.Fields("DS_ENTIDADE").Value), 1, 40)) 'Nome Filial 40 Caracteres
+                        oArquivo.Write(Mid(CStr(cmd2_Remessa.Fields("DS_ENTIDADE").Value).RemoveAcentos(), 1, 40)) 'Nome Filial 40 Caracteres
                     Else
-                        oArquivo.Write(cmd2_Remessa.Fields("DS_ENTIDADE").Value & Space(40 - Len(cmd2_Remessa.Fields("DS_ENTIDADE").Value)))
+                        oArquivo.Write(CStr(cmd2_Remessa.Fields("DS_ENTIDADE").Value).RemoveAcentos() & Space(40 - Len(cmd2_Remessa.Fields("DS_ENTIDADE").Value)))
                     End If
 
                     Dim st_Bairro As String = ""
@@ -498,7 +503,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                     ' Only the hyphen is removed: "12345-678" gives "12345" and "678" below. A CEP
                     ' without 8 digits makes these fields shorter and shifts the rest of the line.
                     st_CEP = Replace(Trim(cmd2_Remessa.Fields("NR_CEP").Value), "-", "")
-                    st_Cidade = Strings.Left(Trim(cmd2_Remessa.Fields("DS_CIDADE").Value), 15)
+                    st_Cidade = Strings.Left(Trim(cmd2_Remessa.Fields("DS_CIDADE").Value).RemoveAcentos(), 15)
                     ' Written as stored, so it has to be exactly two characters to keep the
                     ' columns aligned.
                     st_Estado = cmd2_Remessa.Fields("DS_UF").Value
@@ -544,8 +549,8 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
             oArquivo.Write("9999") 'Codigo Lote
             oArquivo.Write("9") '1 Caracter - Tipo Registro Header Arquivo
             oArquivo.Write(Space(9)) '9 ESPACOS Uso Caixa
-            oArquivo.Write("111111")
-            oArquivo.Write("111111") 'Contador (6 caracteres
+            oArquivo.Write("000001") 'Quantidade de Lotes
+            oArquivo.Write(Format(n_Cont + 1, "000000")) 'Contador (6 caracteres
 
             oArquivo.Write(Space(6)) 'Contador (6 caracteres SE FOR CNAB S 240 E REGISTROS
 
@@ -581,6 +586,8 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
             ' The partly written file stays on disk. When the error comes before the UPDATE,
             ' neither the counter nor the bills are changed.
             oArquivo.Close()
+            If cmd_Remessa IsNot Nothing AndAlso cmd_Remessa.State <> 0 Then cmd_Remessa.Close()
+            If cmd2_Remessa IsNot Nothing AndAlso cmd2_Remessa.State <> 0 Then cmd2_Remessa.Close()
 
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
