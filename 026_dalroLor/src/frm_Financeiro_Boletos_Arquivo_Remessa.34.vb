@@ -16,7 +16,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
         Dim RsBoletoRemessa As New ADODB.Recordset
         Dim Rs_AuxFat As New ADODB.Recordset
         Dim ArquivoSaida As New SaveFileDialog
-        ' Contador advances after every P, Q and R record, but only the P record prints it.
+        ' Contador advances after every P, Q and R record, and each of those records prints it.
         ' Example: the first P is 00001, and a slip with Q and R makes the next P 00004.
         Dim Contador As Integer = 1
         Dim Multa As String = ""
@@ -137,9 +137,9 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
 
                             Dim cpfCnpjDone As String = UtilitarioTexto.RemoverFormatacaoCnpjCpf(.Fields("NR_CPFCNPJ_FILIAL").Value.ToString())
 
-                            ' Encoding.ASCII writes each non-ASCII character as '?', so accented
-                            ' names lose their accents. It also keeps one byte per character,
-                            ' which the fixed positions depend on.
+                            ' Encoding.ASCII writes each non-ASCII character as '?', so the payer
+                            ' and guarantor names and the city go through RemoveAcentos first. It
+                            ' also keeps one byte per character, which the fixed positions depend on.
                             Arquivo = New IO.StreamWriter(ArquivoSaida.FileName, False, System.Text.Encoding.ASCII)
 
                             ' An empty string selects the default layout and the "091" bank field.
@@ -374,7 +374,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                     If Rs_AuxFat.Fields("X_GERAR_OCORRENCIA_BAIXA").Value = "1" Or
                                        Rs_AuxFat.Fields("X_GERAR_OCORRENCIA_ALTERACAO_VENCIMENTO").Value = "1" Then
 
-                                        Arquivo.Write(Nosso_Numero)
+                                        Arquivo.Write(Nosso_Numero.PadLeft(15, "0"c))
                                         ' A new due date is sent only for a due-date change
                                         ' without write-off. Otherwise the date field is eight
                                         ' zeros.
@@ -420,6 +420,9 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                             If CDbl(Juros) > 0 OrElse CDbl(Percentual_Juros) > 0 Then
                                                 Arquivo.Write((Rs_AuxFat.Fields("VL_SALDO").Value * CDbl(Juros)).ToString.Replace(",", "").PadLeft(15, "0"c))
                                             End If
+                                        End If
+                                        If Not (CDbl(Juros) > 0 OrElse CDbl(Percentual_Juros) > 0) Then
+                                            Arquivo.Write("".PadLeft(15, "0"c))
                                         End If
 PularLinha:
                                         Arquivo.Write(("0"))
@@ -484,6 +487,9 @@ PularLinha:
                                                 )
                                             End If
                                         End If
+                                        If Not (CDbl(Juros) > 0 OrElse CDbl(Percentual_Juros) > 0) Then
+                                            Arquivo.Write("".PadLeft(15, "0"c))
+                                        End If
 PularLinhaAterior:
                                         Arquivo.Write(("0"))
                                         Arquivo.Write(("".PadLeft(8, "0"c)))
@@ -525,7 +531,7 @@ PularLinhaAterior:
                                     End If
                                     Arquivo.Write("0001")
                                     Arquivo.Write("3")
-                                    Arquivo.Write("00001")
+                                    Arquivo.Write(Contador.ToString.PadLeft(5, "0"c))
                                     Arquivo.Write("Q")
                                     Arquivo.Write(Space(1))
                                     Arquivo.Write("01")
@@ -536,8 +542,10 @@ PularLinhaAterior:
                                         Arquivo.Write("1")
                                     End If
                                     Arquivo.Write(entidadeCpfCnpjDone.PadLeft(15, "0"c))
-                                    Dim Entidade As String = Rs_AuxFat.Fields("DS_ENTIDADE").Value.ToString()
+                                    Dim Entidade As String = Rs_AuxFat.Fields("DS_ENTIDADE").Value.ToString().RemoveAcentos()
                                     Arquivo.Write(Entidade.Substring(0, Math.Min(40, Entidade.Length)).PadRight(40, " "c))
+                                    Ds_Endereco_Cobranca = ""
+                                    Ds_Bairro_Cobranca = ""
                                     ' The billing address is used whenever its street is present;
                                     ' otherwise the main address is used. Parts are joined with
                                     ' single spaces, and the district is also kept for its own
@@ -592,11 +600,11 @@ PularLinhaAterior:
                                     ' "89.010-000" becomes 89010000.
                                     If Not IsDBNull(Rs_AuxFat.Fields("DS_CIDADE_COBRANCA").Value) AndAlso Not IsDBNull(Rs_AuxFat.Fields("NR_CEP_COBRANCA").Value) Then
                                         Filial_Cep_Cobranca = RegexObj.Replace(Rs_AuxFat.Fields("NR_CEP_COBRANCA").Value.ToString.Trim, "")
-                                        Filial_Cidade_Cobranca = Rs_AuxFat.Fields("DS_CIDADE_COBRANCA").Value.ToString.Trim
+                                        Filial_Cidade_Cobranca = Rs_AuxFat.Fields("DS_CIDADE_COBRANCA").Value.ToString.Trim.RemoveAcentos()
                                         Filial_Estado_Cobranca = Rs_AuxFat.Fields("DS_UF_COBRANCA").Value.ToString
                                     Else
                                         Filial_Cep_Cobranca = RegexObj.Replace(Rs_AuxFat.Fields("NR_CEP").Value.ToString.Trim, "")
-                                        Filial_Cidade_Cobranca = Rs_AuxFat.Fields("DS_CIDADE").Value.ToString.Trim
+                                        Filial_Cidade_Cobranca = Rs_AuxFat.Fields("DS_CIDADE").Value.ToString.Trim.RemoveAcentos()
                                         Filial_Estado_Cobranca = Rs_AuxFat.Fields("DS_UF").Value.ToString
                                     End If
 
@@ -618,7 +626,7 @@ PularLinhaAterior:
                                         End If
                                         Arquivo.Write(cpfCnpjAvalistaDone.PadLeft(15, "0"c))
 
-                                        Dim avalista As String = Rs_AuxFat.Fields("DS_AVALISTA").Value.ToString()
+                                        Dim avalista As String = Rs_AuxFat.Fields("DS_AVALISTA").Value.ToString().RemoveAcentos()
                                         Arquivo.Write(avalista.Substring(0, Math.Min(40, avalista.Length)).PadRight(40, " "c))
                                     Else
                                         Arquivo.Write("0")
@@ -645,7 +653,7 @@ PularLinhaAterior:
                                         End If
                                         Arquivo.Write("0001")
                                         Arquivo.Write("3")
-                                        Arquivo.Write("00001")
+                                        Arquivo.Write(Contador.ToString.PadLeft(5, "0"c))
                                         Arquivo.Write("R")
                                         Arquivo.Write(Space(1))
                                         Arquivo.Write(.Fields("CD_COMANDO").Value.ToString.PadLeft(2, "0"c))
@@ -781,7 +789,7 @@ PularLinhaAterior:
                             ' R gives 1 batch header + 3 details + 1 batch trailer = 5 in the
                             ' batch trailer, and 7 here.
                             qtdTipoRegistroTodos = qtdTipoRegistroTodos + 2
-                            Arquivo.Write(If(BancoCorrespondente_NrBanco = "", Microsoft.VisualBasic.Format(qtdTipoRegistroTodos, "000000"), "000006"))
+                            Arquivo.Write(Microsoft.VisualBasic.Format(qtdTipoRegistroTodos, "000000"))
                             Arquivo.Write(If(BancoCorrespondente_NrBanco = "", "000001", "000000"))
                             Arquivo.Write(Space(204))
                             Arquivo.Write(Chr(13) & Chr(10))
@@ -802,11 +810,13 @@ PularLinhaAterior:
 
                     ' This stores the number already written in the header, as long as nothing
                     ' changed it since the agreement row was read.
-                    ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_FINANCEIRO_BOLETOS_CONVENIOS " &
-                        "SET NR_REMESSA = NR_REMESSA + 1 " &
-                        "WHERE CD_CONVENIO = " & Cd_Convenio)
-                    Atualiza_Titulos_Gerados()
-                    MsgBox("Arquivo Gerado com Sucesso!", MsgBoxStyle.Information, My.Application.Info.Title)
+                    If Arquivo IsNot Nothing Then
+                        ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_FINANCEIRO_BOLETOS_CONVENIOS " &
+                            "SET NR_REMESSA = NR_REMESSA + 1 " &
+                            "WHERE CD_CONVENIO = " & Cd_Convenio)
+                        Atualiza_Titulos_Gerados()
+                        MsgBox("Arquivo Gerado com Sucesso!", MsgBoxStyle.Information, My.Application.Info.Title)
+                    End If
                     frm_Principal.st_Status.Text = "Pronto."
                 Catch ex As Exception
                     ' Arquivo is still Nothing when the failure happens before the file is opened.
