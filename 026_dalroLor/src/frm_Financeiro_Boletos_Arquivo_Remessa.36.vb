@@ -405,6 +405,8 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                             ' 100. For example, a balance of 200.00 at 2 gives
                                             ' 4.00, written as "000000000000400".
                                             SrArquivo.Write(String.Format("{0:#.00}", (rsTitulos.Fields("VL_SALDO").Value * CDbl(vl_Juros_Boleto)) / 100).Replace(",", "").PadLeft(15, "0"))
+                                        Else
+                                            SrArquivo.Write("".PadLeft(15, "0"))
                                         End If
                                     End If
                                 End If
@@ -418,9 +420,9 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                                                                        CDec(rsTitulos.Fields("VL_PARCELA").Value))
 
                                 ' The discount code is "1" only for a positive discount. The date
-                                ' uses the title's NR_DIAS_DESCONTO_BOLETO directly.
+                                ' uses the discount days chosen above for this title.
                                 SrArquivo.Write(If(vlrDesconto > 0, "1", "0"))
-                                SrArquivo.Write(ObterDataDesconto(CDate(rsTitulos.Fields("DT_VENCIMENTO").Value), CInt(rsTitulos.Fields("NR_DIAS_DESCONTO_BOLETO").Value), vlrDesconto))
+                                SrArquivo.Write(ObterDataDesconto(CDate(rsTitulos.Fields("DT_VENCIMENTO").Value), CInt(dt_Vencimento_sDesconto), vlrDesconto))
                                 SrArquivo.Write(vlrDesconto.ToString.Replace(",", "").PadLeft(15, "0"))
 
                                 SrArquivo.Write("".PadLeft(15, " "))
@@ -486,9 +488,11 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
 
                                 SrArquivo.Write(codigoEntidade.PadLeft(15, "0")) ' NÚMERO DE INSCRIÇÃO DO CLIENTE
 
-                                Dim strNome As String = rsTitulos.Fields("DS_ENTIDADE").Value.ToString()
+                                Dim strNome As String = rsTitulos.Fields("DS_ENTIDADE").Value.ToString().RemoveAcentos()
                                 SrArquivo.Write(strNome.Substring(0, Math.Min(40, strNome.Length)).PadRight(40, " ")) 'Nome do Cliente
 
+                                DS_Endereco_Sacado = ""
+                                DS_Bairro_Sacado = ""
                                 'Dados do Endereco do Sacado-Cliente
                                 If Not IsDBNull(rsTitulos.Fields("DS_ENDERECO_COBRANCA").Value) Then
 
@@ -542,11 +546,11 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                     ' The regex strips every non-digit, for example "88.010-000"
                                     ' becomes "88010000".
                                     NR_CEP_Sacado = rg.Replace(rsTitulos.Fields("NR_CEP_COBRANCA").Value.ToString.Trim, "")
-                                    DS_Cidade_Sacado = rsTitulos.Fields("DS_CIDADE_COBRANCA").Value.ToString().Trim
+                                    DS_Cidade_Sacado = rsTitulos.Fields("DS_CIDADE_COBRANCA").Value.ToString().Trim.RemoveAcentos()
                                     DS_UF_Sacado = rsTitulos.Fields("DS_UF_COBRANCA").Value.ToString()
                                 Else
                                     NR_CEP_Sacado = rg.Replace(rsTitulos.Fields("NR_CEP").Value.ToString.Trim, "")
-                                    DS_Cidade_Sacado = rsTitulos.Fields("DS_CIDADE").Value.ToString().Trim
+                                    DS_Cidade_Sacado = rsTitulos.Fields("DS_CIDADE").Value.ToString().Trim.RemoveAcentos()
                                     DS_UF_Sacado = rsTitulos.Fields("DS_UF").Value.ToString()
                                 End If
 
@@ -568,7 +572,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                         SrArquivo.Write("1")
                                     End If
                                     SrArquivo.Write(strCNPJ.PadLeft(15, "0"))
-                                    Dim DS_Aval As String = rsTitulos.Fields("DS_AVALISTA").Value.ToString()
+                                    Dim DS_Aval As String = rsTitulos.Fields("DS_AVALISTA").Value.ToString().RemoveAcentos()
                                     SrArquivo.Write(DS_Aval.Substring(0, Math.Min(40, DS_Aval.Length)).PadRight(40, " "))
                                 Else
                                     SrArquivo.Write("0")
@@ -721,13 +725,11 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                         SrArquivo.Write(Space(9)) ' Uso exclusivo FEBRABAN/CNAB
                         SrArquivo.Write("000001") ' Numero de Lote
                         ' The count grows by 2 to include the file header and this file trailer.
-                        ' With two titles that both have R: 8 + 2 = 10, written as "000010". With
-                        ' a correspondent bank, fixed counts are written instead of the computed
-                        ' one.
+                        ' With two titles that both have R: 8 + 2 = 10, written as "000010".
                         linha_Lote += 2
-                        ' Without a correspondent bank, the computed record count and one batch
-                        ' are written. With one, fixed values are written.
-                        SrArquivo.Write(If(NR_CodigoMoeda = "", Format(linha_Lote, "000000"), "000006"))
+                        ' The computed record count is written with or without a correspondent
+                        ' bank; only the next field differs.
+                        SrArquivo.Write(Format(linha_Lote, "000000"))
                         SrArquivo.Write(If(NR_CodigoMoeda = "", "000001", "000000"))
                         SrArquivo.Write(Space(205))
                         SrArquivo.Write(vbNewLine)
@@ -758,6 +760,12 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                     ' A partly written file stays on disk, and the counter is not advanced.
                     If SrArquivo IsNot Nothing Then
                         SrArquivo.Close()
+                    End If
+                    If rsTitulos IsNot Nothing AndAlso rsTitulos.State = ADODB.ObjectStateEnum.adStateOpen Then
+                        rsTitulos.Close()
+                    End If
+                    If rsConvenio IsNot Nothing AndAlso rsConvenio.State = ADODB.ObjectStateEnum.adStateOpen Then
+                        rsConvenio.Close()
                     End If
                     Call Trata_Erros(ex.Message & vbNewLine & _
                                      "Natureza do Evento:  " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
