@@ -87,6 +87,8 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                         'Caso não existe nenhum boleto.
                         If .RecordCount = 0 Then
                             MsgBox("Nenhum Boleto à Gerar.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                            Dat.Close()
+                            Exit Sub
                         Else
 
                             frm_Principal.st_Status.Text = "Aguarde... Exportando Cabeçalho."
@@ -152,8 +154,9 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                 ' Punctuation is stripped so the length tells a CNPJ (14 digits,
                                 ' e.g. from 99.999.999/9999-99) from a CPF (11 digits, from
                                 ' 999.999.999-99). The company number is read once from the first
-                                ' row and reused in every detail record.
-                                Dim ln_NR_CPFCNPJ_Empresa As String = Replace(.Fields!NR_CPFCNPJ_EMPRESA.Value, ".", "")
+                                ' row and reused in every detail record; with no staged row it is
+                                ' left empty.
+                                Dim ln_NR_CPFCNPJ_Empresa As String = If(.RecordCount > 0, Replace(.Fields!NR_CPFCNPJ_EMPRESA.Value, ".", ""), "")
                                 ln_NR_CPFCNPJ_Empresa = Replace(ln_NR_CPFCNPJ_Empresa, "/", "")
                                 ln_NR_CPFCNPJ_Empresa = Replace(ln_NR_CPFCNPJ_Empresa, "-", "")
 
@@ -503,6 +506,8 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                         ' main address is used. The street line joins street,
                                         ' number, letter, complement and neighborhood, and is cut
                                         ' to 38 characters when written.
+                                        ln_Ds_Endereco = ""
+                                        ln_Ds_Bairro = ""
                                         If Not IsDBNull(.Fields!DS_ENDERECO_COBRANCA.Value) Then
 
                                             If Not IsDBNull(rs_Boleto_Parcelas.Fields!DS_ENDERECO_COBRANCA.Value) Then
@@ -568,7 +573,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                             ' property. City is cut to 15 characters, the width of
                                             ' its column.
                                             ln_Ds_Cidade = Strings.Left(Trim(.Fields!DS_CIDADE_COBRANCA.Value), 15)
-                                            ln_Ds_UF = .Fields!DS_UF_COBRANCA.Value
+                                            ln_Ds_UF = .Fields!DS_UF_COBRANCA.Value.ToString
                                         Else
                                             ln_NR_CEP = Replace(Trim(.Fields!NR_CEP.Value), "-", "")
                                             ln_NR_CEP = Replace(ln_NR_CEP, ".", "")
@@ -616,12 +621,12 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                         Dat.Write(String.Format("{0,-3}", Mid(ln_NR_CEP, 6, 3)))
 
                                         Dat.Write(String.Format("{0,-15}", Mid(ln_Ds_Cidade, 1, 15)))
-                                        ' UF is written unpadded and must be exactly two
-                                        ' characters to keep the columns aligned.
-                                        Dat.Write(ln_Ds_UF)
+                                        ' UF is padded to two characters, so an empty one
+                                        ' keeps the columns aligned.
+                                        Dat.Write(String.Format("{0,-2}", ln_Ds_UF))
 
                                         '303, 304, 305, 306, 307, 308, 309, 310, 311, 312, 313, 314, 315, 316, 317, 318 - Mensagem 1
-                                        Dat.Write(rs_Boleto_Convenio.Fields!DS_INSTRUCOES.Value & Space(40 - Len(rs_Boleto_Convenio.Fields!DS_INSTRUCOES.Value))) '303 - Instruções opcionais
+                                        Dat.Write(String.Format("{0,-40}", Mid(rs_Boleto_Convenio.Fields!DS_INSTRUCOES.Value & "", 1, 40))) '303 - Instruções opcionais
                                         ' Protest days are written as two digits when above zero,
                                         ' two spaces otherwise.
                                         If CDbl(vl_Protesto) > 0 Then '319, 320 - Dias para protesto
