@@ -109,6 +109,10 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                         ' With no convênio row, nothing is written to the file.
                         If .RecordCount = 0 Then
                             MsgBox("Nenhum Boleto à Gerar.", vbExclamation, My.Application.Info.Title)
+                            X_Arquivo.Close()
+                            .Close()
+                            File.Delete(SaveFileDialog1.FileName)
+                            Exit Sub
                         Else
                             EmiteBoleto = .Fields("X_BANCO_EMITE_BOLETO").Value
 
@@ -175,52 +179,51 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rst_Conta, comandoSQL)
                                 comandoSQL = String.Empty
 
-                                ' This assumes at least one staged row, because the company
-                                ' document is read from the current row before RecordCount is
-                                ' checked. Dots, slashes and dashes are removed, e.g.
+                                ' With no staged row the company document is left empty.
+                                ' Dots, slashes and dashes are removed, e.g.
                                 ' "12.345.678/0001-99" becomes 14 digits, which selects "02"
                                 ' below.
-                                Dim NR_CPFCNPJ_EMPRESA_BANCO As String = Replace(.Fields("NR_CPFCNPJ_EMPRESA").Value, ".", "")
+                                Dim NR_CPFCNPJ_EMPRESA_BANCO As String = If(.RecordCount > 0, Replace(.Fields("NR_CPFCNPJ_EMPRESA").Value, ".", ""), "")
                                 NR_CPFCNPJ_EMPRESA_BANCO = Replace(NR_CPFCNPJ_EMPRESA_BANCO, "/", "")
                                 NR_CPFCNPJ_EMPRESA_BANCO = Replace(NR_CPFCNPJ_EMPRESA_BANCO, "-", "")
 
                                 Dim NR_CPFCNPJ_CLIENTE_BANCO As String = ""
-                                ' Fine, interest, protest and discount days are resolved once from
-                                ' the first staged row and reused for every slip in the loop. An
+                                ' Fine, interest, protest and discount days are resolved from
+                                ' each staged row inside the loop. An
                                 ' entity value above zero wins; zero or less falls back to the
                                 ' convênio default.
                                 If .RecordCount > 0 Then
-                                    '// Pega os valores da entidade, se existirem.
-                                    If CDbl(rst_Conta.Fields("PR_MULTA_BOLETO_ENTIDADE").Value) > 0 Then
-                                        Multa = rst_Conta.Fields("PR_MULTA_BOLETO_ENTIDADE").Value
-                                    Else
-                                        Multa = rst_Select.Fields("PR_MULTA_BOLETO").Value
-                                    End If
-
-                                    If CDbl(rst_Conta.Fields("PR_JUROS_BOLETO_ENTIDADE").Value) > 0 Then
-                                        Juros = rst_Conta.Fields("PR_JUROS_BOLETO_ENTIDADE").Value
-                                    Else
-                                        Juros = rst_Select.Fields("PR_JUROS_BOLETO").Value
-                                    End If
-
-                                    If CDbl(rst_Conta.Fields("NR_DIAS_PROTESTO_ENTIDADE").Value) > 0 Then
-                                        Protesto = rst_Conta.Fields("NR_DIAS_PROTESTO_ENTIDADE").Value
-                                    Else
-                                        Protesto = rst_Select.Fields("NR_DIAS_PROTESTO").Value
-                                    End If
-
-                                    Dim Dia_Desconto As String = ""
-                                    If CDbl(rst_Conta.Fields("NR_DIAS_DESCONTO_BOLETO").Value) > 0 Then
-                                        Dia_Desconto = rst_Conta.Fields("NR_DIAS_DESCONTO_BOLETO").Value
-                                    Else
-                                        Dia_Desconto = rst_Select.Fields("NR_DIAS_DESCONTO_BOLETO").Value
-                                    End If
-
-                                    ' Each staged row becomes one 400-column detail line. Rows
-                                    ' flagged for baixa or due-date change take the first branch
-                                    ' and all others the second. Both branches must write the same
-                                    ' total width before the shared payer block below.
                                     While Not .EOF
+                                        '// Pega os valores da entidade, se existirem.
+                                        If CDbl(rst_Conta.Fields("PR_MULTA_BOLETO_ENTIDADE").Value) > 0 Then
+                                            Multa = rst_Conta.Fields("PR_MULTA_BOLETO_ENTIDADE").Value
+                                        Else
+                                            Multa = rst_Select.Fields("PR_MULTA_BOLETO").Value
+                                        End If
+
+                                        If CDbl(rst_Conta.Fields("PR_JUROS_BOLETO_ENTIDADE").Value) > 0 Then
+                                            Juros = rst_Conta.Fields("PR_JUROS_BOLETO_ENTIDADE").Value
+                                        Else
+                                            Juros = rst_Select.Fields("PR_JUROS_BOLETO").Value
+                                        End If
+
+                                        If CDbl(rst_Conta.Fields("NR_DIAS_PROTESTO_ENTIDADE").Value) > 0 Then
+                                            Protesto = rst_Conta.Fields("NR_DIAS_PROTESTO_ENTIDADE").Value
+                                        Else
+                                            Protesto = rst_Select.Fields("NR_DIAS_PROTESTO").Value
+                                        End If
+
+                                        Dim Dia_Desconto As String = ""
+                                        If CDbl(rst_Conta.Fields("NR_DIAS_DESCONTO_BOLETO").Value) > 0 Then
+                                            Dia_Desconto = rst_Conta.Fields("NR_DIAS_DESCONTO_BOLETO").Value
+                                        Else
+                                            Dia_Desconto = rst_Select.Fields("NR_DIAS_DESCONTO_BOLETO").Value
+                                        End If
+
+                                        ' Each staged row becomes one 400-column detail line. Rows
+                                        ' flagged for baixa or due-date change take the first branch
+                                        ' and all others the second. Both branches must write the same
+                                        ' total width before the shared payer block below.
                                         '//Segmento P - Detalhe
 
                                         If .Fields("X_GERAR_OCORRENCIA_BAIXA").Value = "1" Or .Fields("X_GERAR_OCORRENCIA_ALTERACAO_VENCIMENTO").Value = "1" Then
@@ -394,10 +397,9 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                                 Else
                                                     X_Arquivo.Write(Format(X_Data_Vencimento, "ddMMyy"))
                                                 End If
-                                                ' This branch writes the digits of the discount rate
-                                                ' itself, padded to 13, not an amount computed from
-                                                ' VL_PARCELA as the normal-entry branch does.
-                                                X_Arquivo.Write(ObterSomenteNumeros(rst_Conta.Fields("PR_DESC_BOLETO_ENTIDADE").Value.ToString).PadLeft(13, "0"))
+                                                ' As in the normal-entry branch, the amount is
+                                                ' VL_PARCELA × rate / 100.
+                                                X_Arquivo.Write(Replace(Format(CDbl(rst_Conta.Fields("VL_PARCELA").Value * (rst_Conta.Fields("PR_DESC_BOLETO_ENTIDADE").Value / 100)), "00000000000.00"), ",", ""))
                                             Else
                                                 If rst_Conta.Fields("PR_DESC_BOLETO_CONTA_CORRENTE").Value > 0 Then
                                                     If X_Dias_Desconto_Conta_Corrente > 0 Then
@@ -407,7 +409,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                                     Else
                                                         X_Arquivo.Write(Format(X_Data_Vencimento, "ddMMyy"))
                                                     End If
-                                                    X_Arquivo.Write(ObterSomenteNumeros(rst_Conta.Fields("PR_DESC_BOLETO_CONTA_CORRENTE").Value.ToString).PadLeft(13, "0"))
+                                                    X_Arquivo.Write(Replace(Format(CDbl(rst_Conta.Fields("VL_PARCELA").Value * (rst_Conta.Fields("PR_DESC_BOLETO_CONTA_CORRENTE").Value / 100)), "00000000000.00"), ",", ""))
                                                 Else
                                                     ' With no discount, six zeros for the date and 13
                                                     ' for the value keep the same width as a filled
@@ -510,9 +512,9 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
 
                                             X_Arquivo.Write(Format(CDbl(rst_Select.Fields("NR_CARTEIRA").Value), "00")) '01 - Cobrança Simples
                                             X_Arquivo.Write(Format(CDbl(rst_Select.Fields("CD_COMANDO").Value), "00"))
-                                            ' The whole document number goes into 10 digits; a
+                                            ' The digits of the document number go into 10 digits; a
                                             ' longer number widens the line.
-                                            X_Arquivo.Write(Format(CDbl(.Fields("NR_DOCUMENTO").Value), "0000000000"))
+                                            X_Arquivo.Write(Format(CDbl(ObterSomenteNumeros(.Fields("NR_DOCUMENTO").Value.ToString)), "0000000000"))
                                             X_Arquivo.Write(Format(CDate(.Fields("DT_VENCIMENTO").Value), "ddMMyy"))
                                             X_Arquivo.Write(Format(Int(.Fields("VL_SALDO").Value * 100), "0000000000000"))
                                             X_Arquivo.Write("756")
@@ -691,7 +693,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                         If Not IsDBNull(.Fields("DS_CIDADE_COBRANCA").Value) AndAlso Not IsDBNull(.Fields("NR_CEP_COBRANCA").Value) Then
                                             Cep = Replace(Trim(.Fields("NR_CEP_COBRANCA").Value), "-", "")
                                             Cidade = Strings.Left(Trim(.Fields("DS_CIDADE_COBRANCA").Value), 15)
-                                            UF = .Fields("DS_UF_COBRANCA").Value
+                                            UF = .Fields("DS_UF_COBRANCA").Value.ToString
                                         Else
                                             Cep = Replace(Trim(.Fields("NR_CEP").Value), "-", "")
                                             Cidade = Strings.Left(Trim(.Fields("DS_CIDADE").Value), 15)
@@ -711,7 +713,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                         '/// Código do boleto pode ser alterado e enviado para a remessa através de um cadastro.
 
                                         If rst_Select.Fields("DS_PROTESTAR").Value = "S" Then
-                                            ' The protest days resolved from the first staged row
+                                            ' The protest days resolved from the current staged row
                                             ' apply only when the convênio has DS_PROTESTAR = "S".
                                             X_Arquivo.Write(Format(CDbl(Protesto), "00"))
                                         Else
@@ -757,8 +759,8 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                     frm_Principal.st_Status.Text = "Pronto."
                     Windows.Forms.Application.DoEvents()
 
-                    ' This runs even when the convênio query returned no row. In that case the
-                    ' file is left empty, and the counter update and success message still follow.
+                    ' This runs only when the convênio query returned a row; otherwise the
+                    ' method has already returned.
                     CnBanco.Execute("UPDATE DBO.TBL_FINANCEIRO_BOLETOS_CONVENIOS SET NR_REMESSA = NR_REMESSA + 1 WHERE CD_CONVENIO = " & Convenio)
 
                     Atualiza_Titulos_Gerados()
