@@ -102,7 +102,12 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                 Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name(), Me.Name, 0, rs, strSql)
 
                 If rs.RecordCount = 0 Then
+                    Texto.Close()
+                    rs.Close()
+                    File.Delete(ArquivoTexto.FileName)
                     MsgBox("Nenhum Boleto à Gerar.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                    frm_Principal.st_Status.Text = "Pronto."
+                    Exit Sub
                 Else
 
                     'Cabeçalho Arquivo
@@ -215,6 +220,9 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                             ' than zero; otherwise the convenio default applies. CDbl on a null
                             ' field throws and lands in the Catch.
                             PrMulta = Format(If(CDbl(rsTitulo.Fields("PR_MULTA_BOLETO_ENTIDADE").Value) > 0, rsTitulo.Fields("PR_MULTA_BOLETO_ENTIDADE").Value, rs.Fields("PR_MULTA_BOLETO").Value), "Standard")
+                            ' PrMulta then takes the interest rate: the P segment fields that read
+                            ' it are the interest (juros) code, date and value; the fine goes in
+                            ' the R segment, which reads its own rate.
                             PrMulta = If(CDbl(rsTitulo.Fields("PR_JUROS_BOLETO_ENTIDADE").Value) > 0, rsTitulo.Fields("PR_JUROS_BOLETO_ENTIDADE").Value, rs.Fields("PR_JUROS_BOLETO").Value)
                             ' E.g. an entity value of 0 and a convenio value of 30 gives 30
                             ' protest days.
@@ -365,7 +373,6 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                 Texto.Write(LoteServicoDV)
                                 Texto.Write(Space(1) + vbNewLine)
 
-                                nr_TotalRegistroDetalhe += 1
                             Else
 
                                 ' 13-digit document plus 2-digit parcel, e.g. 4521 and 3 give
@@ -485,6 +492,8 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                             ' Street, number, letter, complement and district come from the
                             ' billing address whenever a billing street exists; otherwise they
                             ' come from the main address.
+                            Sindicato_Endereco = ""
+                            Sindicato_Bairro = ""
                             If Not IsDBNull(rsTitulo.Fields("DS_ENDERECO_COBRANCA").Value) Then
                                 If Not IsDBNull(rsTitulo.Fields("DS_ENDERECO_COBRANCA").Value) Then
                                     Sindicato_Endereco = rsTitulo.Fields("DS_ENDERECO_COBRANCA").Value
