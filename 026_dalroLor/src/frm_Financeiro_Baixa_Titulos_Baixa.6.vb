@@ -59,6 +59,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa
             If vlSaldoContaAdiantamento > 0 Then
                 If Convert.ToDouble(CDec(txt_VlRecebido.Text)) > vlSaldoContaAdiantamento Then
                     MsgBox("O valor informado é maior do que o valor de adiantamento selecionado. Favor corrigir!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                    Procedures.Loading_Fim(False)
                     Exit Sub
                 End If
             End If
@@ -279,6 +280,8 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa
                                 txt_Moeda.Text = ""
                                 lbl_Moeda.Text = ""
                                 Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_Moeda, "Deve se Cadastrado o Cheque Referente a Baixa Atual.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
+                                Procedures.Loading_Fim(False)
+                                Exit Sub
                             End If
                         End If
                         If Trim(txt_NrCheque.Text) <> "" Then
@@ -314,7 +317,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa
 
             Dim parcelaParaValidacaoMundiPagg As Mivorio.Empresarial.BD.Tabelas.TituloReceberParcela = _repositorioFinanceiro.ObterParcelaTituloReceberNumeroParcela(CInt(ed_Lancamento.Text), CInt(ed_NrParcela.Text))
 
-            If Not IsNothing(parcelaParaValidacaoMundiPagg?.Convenio) AndAlso
+            If Mid(Me.lab_Origem.Text, 1, 2) = "CR" AndAlso Not IsNothing(parcelaParaValidacaoMundiPagg?.Convenio) AndAlso
                _repositorioFinanceiro.ObterConvenio(CStr(parcelaParaValidacaoMundiPagg.Convenio.Value)).BoletoMundiPagg Then
 
                 Dim msgErroVerificacaoMundiPagg = String.Empty
@@ -328,6 +331,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa
 
                 If Not String.IsNullOrEmpty(msgErroVerificacaoMundiPagg) Then
                     MsgBox(msgErroVerificacaoMundiPagg, MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                    Procedures.Loading_Fim(False)
                     Exit Sub
 
                 End If
@@ -488,14 +492,15 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa
                 X_Gravou = True
 
                 cdProjecao = RetornarProjecoes()
+
+                Call .Update()
+
                 If cdProjecao > 0 Then
                     Dim dataPagamento = CDate(.Fields("DT_PAGAMENTO").Value)
                     Dim valorPago = .Fields("VL_PAGAMENTO").Value.ToString.Replace(",", ".")
                     Dim updateProjecao = $"UPDATE TBL_FINANCEIRO_PROJECOES_PARCELAS SET DT_PAGAMENTO = {Funcoes.FormatStandardDateTime(dataPagamento)}, VL_PAGAMENTO = {valorPago} WHERE CD_LANCAMENTO = {cdProjecao} And NR_PARCELA = {.Fields("NR_PARCELA").Value}"
                     ConexaoBd.CnBanco.Execute(updateProjecao)
                 End If
-
-                Call .Update()
 
                 'Atualiza Codigo do Usuário que Liberou o Crédito Bloqueado
                 If Variaveis.X_Autorizou_Credito Then
@@ -606,7 +611,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa
 
                                 If ParcelasVenda.Count > 0 Then
                                     For Each itemParcela In ParcelasVenda
-                                        If percentualComissao > 0 Then
+                                        If percentualComissao > 0 AndAlso vlRecebido > 0 Then
                                             vlComissao = _repositorioFinanceiro.ObterValorComissao(item.CodigoNotaFaturamento, CInt(ed_Lancamento.Text), itemParcela.nrParcela, Variaveis.Codigo_Empresa, Variaveis.Codigo_Filial)
 
                                             If Convert.ToDouble(itemParcela.vlSaldo) - vlComissao >= Convert.ToDouble(vlRecebido) Then
@@ -656,7 +661,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa
                                     comissao.CodigoEmpresa = Variaveis.Codigo_Empresa
                                     comissao.CodigoFilial = Variaveis.Codigo_Filial
                                     comissao.CodigoUsuario = Variaveis.Codigo_Usuario
-                                    comissao.CodigoVenda = codigoVenda
+                                    comissao.CodigoVenda = item.CodigoNotaFaturamento.GetValueOrDefault()
                                     comissao.CodigoLancamento = CInt(ed_Lancamento.Text)
                                     comissao.CodigoVendedor = cdVendedorComisionado
                                     comissao.PercentualComissao = percentualComissao
