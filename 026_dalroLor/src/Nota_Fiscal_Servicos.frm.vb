@@ -30,7 +30,7 @@ Partial Public Class frm_Outras_Notas
                         .ActiveConnection = ConexaoBd.CnBanco
                         .CursorLocation = 3
 
-                        If Variaveis.X_Exibir_Adiantamentos_Todas_Filiais = True Then
+                        If Variaveis.X_Exibir_Adiantamentos_Todas_Filiais = False Then
                             X_SQL = "SELECT ISNULL(SUM(VL_SAIDA),0) AS VL_SAIDA, CD_CONTA_CORRENTE_ENTRADA FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS " &
                                             "WHERE (CD_EMPRESA = " & Variaveis.Codigo_Empresa & ") AND (CD_FILIAL = " & Variaveis.Codigo_Filial & ") " &
                                             "GROUP BY CD_CONTA_CORRENTE_ENTRADA, CD_ENTIDADE, X_ADTO_FORNECEDOR " &
@@ -48,7 +48,7 @@ Partial Public Class frm_Outras_Notas
                         If .RecordCount > 0 Then Saldo = .Fields("VL_SAIDA").Value
                         If .State = 1 Then .Close()
 
-                        If Variaveis.X_Exibir_Adiantamentos_Todas_Filiais = True Then
+                        If Variaveis.X_Exibir_Adiantamentos_Todas_Filiais = False Then
                             X_SQL = "SELECT ISNULL(SUM(VL_ENTRADA),0) AS VL_ENTRADA, CD_CONTA_CORRENTE_ENTRADA FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS " &
                                             "WHERE (CD_EMPRESA = " & Variaveis.Codigo_Empresa & ") AND (CD_FILIAL = " & Variaveis.Codigo_Filial & ") " &
                                             "GROUP BY CD_CONTA_CORRENTE_ENTRADA, CD_ENTIDADE, X_ADTO_FORNECEDOR " &

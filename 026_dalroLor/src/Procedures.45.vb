@@ -5,7 +5,7 @@ Partial Module Procedures
 
     ''' <summary>
     ''' Warns only when advances received exceed advances used. With
-    ''' X_Exibir_Adiantamentos_Todas_Filiais True, both queries also filter by Codigo_Filial;
+    ''' X_Exibir_Adiantamentos_Todas_Filiais False, both queries also filter by Codigo_Filial;
     ''' otherwise they filter by company only.
     ''' </summary>
     Public Sub Verifica_Valor_Adiantamento(ByVal Cod_Cliente As Integer)
@@ -36,7 +36,7 @@ Partial Module Procedures
                 .CursorLocation = CursorLocationEnum.adUseClient
 
                 ' PESQUISA SE O CLIENTE ATUAL POSSUI ADIANTAMENTO
-                If X_Exibir_Adiantamentos_Todas_Filiais = True Then
+                If X_Exibir_Adiantamentos_Todas_Filiais = False Then
                     ' HAVING keeps only this customer's advance rows. Grouping by
                     ' CD_CONTA_CORRENTE_SAIDA gives one row per account.
                     Sql = "SELECT ISNULL(SUM(VL_SAIDA),0) AS VL_SAIDA, CD_CONTA_CORRENTE_SAIDA" & _
@@ -65,7 +65,7 @@ Partial Module Procedures
                 ' before Abrir_RecordSet opens it again.
                 If .State = ObjectStateEnum.adStateOpen Then .Close()
 
-                If X_Exibir_Adiantamentos_Todas_Filiais = True Then
+                If X_Exibir_Adiantamentos_Todas_Filiais = False Then
                     Sql = "SELECT ISNULL(SUM(VL_ENTRADA),0) AS VL_ENTRADA, CD_CONTA_CORRENTE_SAIDA" & _
                                     " FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS" & _
                                     " WHERE (CD_EMPRESA = " & Codigo_Empresa & ")" & _

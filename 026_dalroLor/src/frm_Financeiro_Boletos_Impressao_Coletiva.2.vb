@@ -188,10 +188,10 @@ Partial Public Class frm_Financeiro_Boletos_Impressao_Coletiva
                     ' This runs one query per listed row, so load time grows with the number of
                     ' rows.
                     For I As Long = 0 To dgv_Titulos.RowCount - 1
-                        If Variaveis.X_Exibir_Adiantamentos_Todas_Filiais Then
+                        If Not Variaveis.X_Exibir_Adiantamentos_Todas_Filiais Then
                             ' Rows are grouped per outgoing account, so a customer with advances
                             ' on several accounts returns several rows and only the first row's
-                            ' balance is shown. When the flag is set the sum is limited to the
+                            ' balance is shown. When the flag is clear the sum is limited to the
                             ' current branch; otherwise it covers every branch of the company.
                             Sql_var = "SELECT ISNULL(SUM(VL_ENTRADA),0) - ISNULL(SUM(VL_SAIDA),0) AS VL_SALDO, CD_CONTA_CORRENTE_SAIDA FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS " & _
                                                   "WHERE (CD_EMPRESA = " & Codigo_Empresa & ") AND (CD_FILIAL = " & Codigo_Filial & ") " & _

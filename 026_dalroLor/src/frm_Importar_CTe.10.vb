@@ -113,7 +113,7 @@ Partial Public Class frm_Importar_CTe
             Rst.ActiveConnection = CnBanco
             Rst.CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
-            If Variaveis.X_Exibir_Adiantamentos_Todas_Filiais = True Then
+            If Variaveis.X_Exibir_Adiantamentos_Todas_Filiais = False Then
                 SQL = "SELECT ISNULL(SUM(VL_SAIDA),0) AS VL_SAIDA, CD_CONTA_CORRENTE_ENTRADA FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS WHERE (CD_EMPRESA = " & Codigo_Empresa & ") AND (CD_FILIAL = " & Codigo_Filial & ") GROUP BY CD_CONTA_CORRENTE_ENTRADA, CD_ENTIDADE, X_ADTO_FORNECEDOR HAVING CD_ENTIDADE = " & Fornecedor & " AND X_ADTO_FORNECEDOR = 1 "
             Else
                 SQL = "SELECT ISNULL(SUM(VL_SAIDA),0) AS VL_SAIDA, CD_CONTA_CORRENTE_ENTRADA FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS WHERE (CD_EMPRESA = " & Codigo_Empresa & ") GROUP BY CD_CONTA_CORRENTE_ENTRADA, CD_ENTIDADE, X_ADTO_FORNECEDOR HAVING CD_ENTIDADE = " & Fornecedor & " AND X_ADTO_FORNECEDOR = 1 "
@@ -128,7 +128,7 @@ Partial Public Class frm_Importar_CTe
 
             If Rst.State = 1 Then Rst.Close()
 
-            If Variaveis.X_Exibir_Adiantamentos_Todas_Filiais = True Then
+            If Variaveis.X_Exibir_Adiantamentos_Todas_Filiais = False Then
                 SQL = "SELECT ISNULL(SUM(VL_ENTRADA),0) AS VL_ENTRADA, CD_CONTA_CORRENTE_ENTRADA FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS WHERE (CD_EMPRESA = " & Codigo_Empresa & ") AND (CD_FILIAL = " & Codigo_Filial & ") GROUP BY CD_CONTA_CORRENTE_ENTRADA, CD_ENTIDADE, X_ADTO_FORNECEDOR HAVING CD_ENTIDADE = " & Fornecedor & " AND X_ADTO_FORNECEDOR = 1"
             Else
                 SQL = "SELECT ISNULL(SUM(VL_ENTRADA),0) AS VL_ENTRADA, CD_CONTA_CORRENTE_ENTRADA FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS WHERE (CD_EMPRESA = " & Codigo_Empresa & ") GROUP BY CD_CONTA_CORRENTE_ENTRADA, CD_ENTIDADE, X_ADTO_FORNECEDOR HAVING CD_ENTIDADE = " & Fornecedor & " AND X_ADTO_FORNECEDOR = 1"

@@ -35,7 +35,7 @@ Partial Public Class frm_NotaFiscal_Entrada
                 'descobrir o Saldo do Fornecedor pela data também, retornando no Adiantamento o que o
                 'Fornecedor realmente Possui em aberto.
                 '30/06/2021 - Removendo Filtro por Data X_ADTO_FORNECEDOR = 1 (Movimentação em Lote).
-                If Variaveis.X_Exibir_Adiantamentos_Todas_Filiais = True Then
+                If Variaveis.X_Exibir_Adiantamentos_Todas_Filiais = False Then
                     Filtro = "SELECT ISNULL(SUM(VL_SAIDA),0) AS VL_SAIDA, CD_CONTA_CORRENTE_ENTRADA " & _
                              "FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS " & _
                              "WHERE (CD_EMPRESA = " & Variaveis.Codigo_Empresa & ") AND (CD_FILIAL = " & Variaveis.Codigo_Filial & ") " & _
@@ -72,7 +72,7 @@ Partial Public Class frm_NotaFiscal_Entrada
                 'descobrir o Saldo do Fornecedor pela data também, retornando no Adiantamento o que o
                 'Fornecedor realmente Possui em aberto.
                 '30/06/2021 - Removendo Filtro por Data X_ADTO_FORNECEDOR = 1 (Movimentação em Lote).
-                If Variaveis.X_Exibir_Adiantamentos_Todas_Filiais = True Then
+                If Variaveis.X_Exibir_Adiantamentos_Todas_Filiais = False Then
                     Filtro = "SELECT ISNULL(SUM(VL_ENTRADA),0) AS VL_ENTRADA, CD_CONTA_CORRENTE_ENTRADA " & _
                              "FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS " & _
                              "WHERE (CD_EMPRESA = " & Variaveis.Codigo_Empresa & ") AND (CD_FILIAL = " & Variaveis.Codigo_Filial & ") " & _

@@ -51,10 +51,10 @@ Partial Public Class frm_Notas_Faturamento
             With ObjetoQuery
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseServer
-                ' When this flag is set, both sums are limited to the current branch. Otherwise
+                ' When this flag is clear, both sums are limited to the current branch. Otherwise
                 ' they cover every branch of the company. Grouping by CD_CONTA_CORRENTE_SAIDA
                 ' gives one row per exit account.
-                If Variaveis.X_Exibir_Adiantamentos_Todas_Filiais = True Then
+                If Variaveis.X_Exibir_Adiantamentos_Todas_Filiais = False Then
                     X_SQL = "SELECT ISNULL(SUM(VL_SAIDA),0) AS VL_SAIDA, " &
                                   "CD_CONTA_CORRENTE_SAIDA " &
                              "FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS " &
@@ -83,7 +83,7 @@ Partial Public Class frm_Notas_Faturamento
                 End If
                 If .State = 1 Then .Close()
                 'Carregar o valor do adiantamento (Entradas) caso exista.
-                If Variaveis.X_Exibir_Adiantamentos_Todas_Filiais = True Then
+                If Variaveis.X_Exibir_Adiantamentos_Todas_Filiais = False Then
                     X_SQL = "SELECT ISNULL(SUM(VL_ENTRADA),0) AS VL_ENTRADA, " &
                                   "CD_CONTA_CORRENTE_SAIDA " &
                              "FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS " &

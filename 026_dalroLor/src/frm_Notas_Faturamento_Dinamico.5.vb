@@ -60,10 +60,10 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
             End With
 
-            ' When the flag is set, the sums are restricted to the current branch; otherwise they
+            ' When the flag is clear, the sums are restricted to the current branch; otherwise they
             ' cover every branch of the company. HAVING limits the groups to this customer's
             ' advances.
-            If Variaveis.X_Exibir_Adiantamentos_Todas_Filiais = True Then
+            If Variaveis.X_Exibir_Adiantamentos_Todas_Filiais = False Then
                 strSQL = "SELECT ISNULL(SUM(VL_SAIDA),0) AS VL_SAIDA, CD_CONTA_CORRENTE_SAIDA FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS WHERE (CD_EMPRESA = " & Variaveis.Codigo_Empresa & ") AND (CD_FILIAL = " & Variaveis.Codigo_Filial & ") GROUP BY CD_CONTA_CORRENTE_SAIDA, CD_ENTIDADE, X_ADTO_CLIENTE HAVING CD_ENTIDADE = " & codigoCliente & " AND X_ADTO_CLIENTE = 1 "
             Else
                 strSQL = "SELECT ISNULL(SUM(VL_SAIDA),0) AS VL_SAIDA, CD_CONTA_CORRENTE_SAIDA FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS WHERE (CD_EMPRESA = " & Variaveis.Codigo_Empresa & ") GROUP BY CD_CONTA_CORRENTE_SAIDA, CD_ENTIDADE, X_ADTO_CLIENTE HAVING CD_ENTIDADE = " & codigoCliente & " AND X_ADTO_CLIENTE = 1 "
@@ -88,7 +88,7 @@ Partial Public Class frm_Notas_Faturamento_Dinamico
 
             ' This recordset is not closed after it is read, because its CD_CONTA_CORRENTE_SAIDA
             ' is needed after the user confirms.
-            If Variaveis.X_Exibir_Adiantamentos_Todas_Filiais = True Then
+            If Variaveis.X_Exibir_Adiantamentos_Todas_Filiais = False Then
                 strSQL = "SELECT ISNULL(SUM(VL_ENTRADA),0) AS VL_ENTRADA, CD_CONTA_CORRENTE_SAIDA FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS WHERE (CD_EMPRESA = " & Variaveis.Codigo_Empresa & ") AND (CD_FILIAL = " & Variaveis.Codigo_Filial & ") GROUP BY CD_CONTA_CORRENTE_SAIDA, CD_ENTIDADE, X_ADTO_CLIENTE HAVING CD_ENTIDADE = " & codigoCliente & " AND X_ADTO_CLIENTE = 1"
             Else
                 strSQL = "SELECT ISNULL(SUM(VL_ENTRADA),0) AS VL_ENTRADA, CD_CONTA_CORRENTE_SAIDA FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS WHERE (CD_EMPRESA = " & Variaveis.Codigo_Empresa & ") GROUP BY CD_CONTA_CORRENTE_SAIDA, CD_ENTIDADE, X_ADTO_CLIENTE HAVING CD_ENTIDADE = " & codigoCliente & " AND X_ADTO_CLIENTE = 1"

@@ -82,7 +82,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
                 ' below rely on it.
                 .CursorLocation = 3 'ADODB.CursorLocationEnum.adUseClient
 
-                If Variaveis.X_Exibir_Adiantamentos_Todas_Filiais = True Then
+                If Variaveis.X_Exibir_Adiantamentos_Todas_Filiais = False Then
                     strSql = "SELECT ISNULL(SUM(VL_SAIDA),0) AS VL_SAIDA, CD_CONTA_CORRENTE_SAIDA FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS WHERE (CD_EMPRESA = " & Variaveis.Codigo_Empresa & ") AND (CD_FILIAL = " & Variaveis.Codigo_Filial & ") GROUP BY CD_CONTA_CORRENTE_SAIDA, CD_ENTIDADE, X_ADTO_CLIENTE HAVING CD_ENTIDADE = " & Val(txt_Cliente.Text) & " AND X_ADTO_CLIENTE = 1 "
                 Else
                     strSql = "SELECT ISNULL(SUM(VL_SAIDA),0) AS VL_SAIDA, CD_CONTA_CORRENTE_SAIDA FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS WHERE (CD_EMPRESA = " & Variaveis.Codigo_Empresa & ") GROUP BY CD_CONTA_CORRENTE_SAIDA, CD_ENTIDADE, X_ADTO_CLIENTE HAVING CD_ENTIDADE = " & Val(txt_Cliente.Text) & " AND X_ADTO_CLIENTE = 1 "
@@ -101,7 +101,7 @@ Partial Public Class frm_Notas_Faturamento_NFSe
                 End If
                 If .State = 1 Then .Close()
 
-                If Variaveis.X_Exibir_Adiantamentos_Todas_Filiais = True Then
+                If Variaveis.X_Exibir_Adiantamentos_Todas_Filiais = False Then
                     strSql = "SELECT ISNULL(SUM(VL_ENTRADA),0) AS VL_ENTRADA, CD_CONTA_CORRENTE_SAIDA FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS WHERE (CD_EMPRESA = " & Variaveis.Codigo_Empresa & ") AND (CD_FILIAL = " & Variaveis.Codigo_Filial & ") GROUP BY CD_CONTA_CORRENTE_SAIDA, CD_ENTIDADE, X_ADTO_CLIENTE HAVING CD_ENTIDADE = " & Val(txt_Cliente.Text) & " AND X_ADTO_CLIENTE = 1"
                 Else
                     strSql = "SELECT ISNULL(SUM(VL_ENTRADA),0) AS VL_ENTRADA, CD_CONTA_CORRENTE_SAIDA FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS WHERE (CD_EMPRESA = " & Variaveis.Codigo_Empresa & ") GROUP BY CD_CONTA_CORRENTE_SAIDA, CD_ENTIDADE, X_ADTO_CLIENTE HAVING CD_ENTIDADE = " & Val(txt_Cliente.Text) & " AND X_ADTO_CLIENTE = 1"

@@ -50,9 +50,9 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                 ' server cursor can report -1.
                 .CursorLocation = 3
 
-                ' With this flag set, both queries also filter by the current branch; otherwise
+                ' With this flag clear, both queries also filter by the current branch; otherwise
                 ' they cover the whole company.
-                If Variaveis.X_Exibir_Adiantamentos_Todas_Filiais Then
+                If Not Variaveis.X_Exibir_Adiantamentos_Todas_Filiais Then
                     X_Sql = "SELECT ISNULL(SUM(VL_SAIDA),0) AS VL_SAIDA, CD_CONTA_CORRENTE_SAIDA " &
                               "FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS " &
                               "WHERE (CD_EMPRESA = " & Variaveis.Codigo_Empresa & ") AND " &
@@ -82,7 +82,7 @@ Partial Public Class frm_Notas_Faturamento_Simplificado
                 ' RsEntSai is reopened for the entradas query, so it is closed first.
                 If .State = 1 Then .Close()
 
-                If Variaveis.X_Exibir_Adiantamentos_Todas_Filiais Then
+                If Not Variaveis.X_Exibir_Adiantamentos_Todas_Filiais Then
                     X_Sql = "SELECT ISNULL(SUM(VL_ENTRADA),0) AS VL_ENTRADA, CD_CONTA_CORRENTE_SAIDA " &
                            "FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS " &
                            "WHERE (CD_EMPRESA = " & Variaveis.Codigo_Empresa & ") AND " &
