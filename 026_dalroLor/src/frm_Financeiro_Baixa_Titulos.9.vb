@@ -258,9 +258,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos
             Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         Finally
             Try
-                If Rs IsNot Nothing AndAlso Rs.State = 1 Then
-                    Rs.Close()
-                End If
+                Fechar_Recordset(Rs)
             Catch ex3 As Exception
             End Try
         End Try

@@ -156,7 +156,7 @@ Partial Public Class frm_Financeiro_Baixa_Titulos_Baixa_Multipla
             Procedures.Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name(), Me.Name(), Nothing)
 
         Finally
-            If Rst_Adiantamento IsNot Nothing AndAlso Rst_Adiantamento.State = 1 Then Rst_Adiantamento.Close()
+            Fechar_Recordset(Rst_Adiantamento)
         End Try
     End Sub
 

@@ -586,8 +586,8 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
             ' The partly written file stays on disk. When the error comes before the UPDATE,
             ' neither the counter nor the bills are changed.
             oArquivo.Close()
-            If cmd_Remessa IsNot Nothing AndAlso cmd_Remessa.State <> 0 Then cmd_Remessa.Close()
-            If cmd2_Remessa IsNot Nothing AndAlso cmd2_Remessa.State <> 0 Then cmd2_Remessa.Close()
+            Fechar_Recordset(cmd_Remessa)
+            Fechar_Recordset(cmd2_Remessa)
 
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try

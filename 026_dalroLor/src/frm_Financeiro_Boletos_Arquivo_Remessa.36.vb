@@ -761,12 +761,8 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                     If SrArquivo IsNot Nothing Then
                         SrArquivo.Close()
                     End If
-                    If rsTitulos IsNot Nothing AndAlso rsTitulos.State = ADODB.ObjectStateEnum.adStateOpen Then
-                        rsTitulos.Close()
-                    End If
-                    If rsConvenio IsNot Nothing AndAlso rsConvenio.State = ADODB.ObjectStateEnum.adStateOpen Then
-                        rsConvenio.Close()
-                    End If
+                    Fechar_Recordset(rsTitulos)
+                    Fechar_Recordset(rsConvenio)
                     Call Trata_Erros(ex.Message & vbNewLine & _
                                      "Natureza do Evento:  " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
                 End Try
