@@ -36,7 +36,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
       Dim mcNumMora As String = ""
       Dim mDataProtesto As String
       Dim mDataDesconto As String = ""
-      Dim mContador_Valor_Total_Titulos As Integer = 0
+      Dim mContador_Valor_Total_Titulos As Long = 0
       Dim EnderecoSacado As String = ""
       Dim BairroSacado As String = ""
       Dim CepSacado As String = ""
@@ -380,9 +380,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                            ldblValor = RsTitulos_Select.Fields("VL_SALDO").Value
 
                         End If
-                        ' Totals are kept as whole cents in an Integer. A batch summing above
-                        ' 21,474,836.47 raises an OverflowException, which the handler catches
-                        ' after closing the file, and the remittance number is left unchanged.
+                        ' Totals are kept as whole cents in a Long.
                         mContador_Valor_Total_Titulos = mContador_Valor_Total_Titulos + Int(ldblValor * 100)
 
                         lArquivo.Write("00000") 'Especie
@@ -472,7 +470,6 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                                           "09", Space(2)))
                         lArquivo.Write(mCd_Zero)
                         lArquivo.Write(Space(1) & vbNewLine)
-                        mContador_Sequencia += 1
 
                      Else
                         ' Seu número is the document number in 13 digits followed by the
@@ -592,6 +589,8 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Remessa
                      lArquivo.Write(mTag.Substring(0, Math.Min(40, mTag.Length)).PadRight(40, " "))
 
                      'Endereco
+                     EnderecoSacado = ""
+                     BairroSacado = ""
                      If Not IsDBNull(RsTitulos_Select.Fields("DS_ENDERECO_COBRANCA").Value) Then
                         If Not IsDBNull(RsTitulos_Select.Fields("DS_ENDERECO_COBRANCA").Value) Then
                            EnderecoSacado = RsTitulos_Select.Fields("DS_ENDERECO_COBRANCA").Value
