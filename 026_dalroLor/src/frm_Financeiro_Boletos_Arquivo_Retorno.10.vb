@@ -108,7 +108,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
         frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tipo Data Baixa Título Arquivo Retorno."
         Application.DoEvents()
 
-        Dim Nr_Data_Baixa_Titulo As Long = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, "NR_DATA_BAIXA_TITULO_ARQUIVO_RETORNO", "SEL_FINANCEIRO_BOLETOS_CONVENIOS", "CD_CONVENIO = " & txt_Convenio.Text, "", "")
+        Dim Nr_Data_Baixa_Titulo As Long = Val(Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, "NR_DATA_BAIXA_TITULO_ARQUIVO_RETORNO", "SEL_FINANCEIRO_BOLETOS_CONVENIOS", "CD_CONVENIO = " & txt_Convenio.Text, "", ""))
 
         frm_Principal.st_Status.Text = "Aguarde... Pesquisando Código Bacen do Convênio."
         Application.DoEvents()
@@ -240,13 +240,14 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                             Cd_Lancamento = .Fields("CD_LANCAMENTO").Value
                             If Not IsDBNull(.Fields("CD_NOTA_FATURAMENTO").Value) Then Cd_Nota_Faturamento = .Fields("CD_NOTA_FATURAMENTO").Value
                             Cd_Cliente = .Fields("CD_CLIENTE").Value
-                            Vl_Parcela_Original_Titulo_Agrupado = .Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value
+                            Vl_Parcela_Original_Titulo_Agrupado = .Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value.ToString
                             Vl_Saldo = .Fields("VL_SALDO").Value
                             Nr_Parcela = .Fields("NR_PARCELA").Value
                             If .Fields("X_BOLETO_AGRUPADO").Value = True Then X_Boleto_Agrupado_CR = 1
                         Else
                             ' An empty balance makes the next check mark the slip as not located.
                             Vl_Saldo = ""
+                            Vl_Parcela_Original_Titulo_Agrupado = ""
                             Cd_Lancamento = 0
                             Nr_Parcela = 0
                         End If
