@@ -112,10 +112,10 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
         frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tipo Data Baixa Título Arquivo Retorno."
         Application.DoEvents()
 
-        DT_DATA_BAIXA_TITULO_ARQUIVO_RETORNO = Busca_Campo_Tabela(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, _
+        DT_DATA_BAIXA_TITULO_ARQUIVO_RETORNO = Val(Busca_Campo_Tabela(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, _
                                                                   "NR_DATA_BAIXA_TITULO_ARQUIVO_RETORNO", _
                                                                   "SEL_FINANCEIRO_BOLETOS_CONVENIOS", _
-                                                                  "CD_CONVENIO = " & Me.txt_Convenio.Text, "", "")
+                                                                  "CD_CONVENIO = " & Me.txt_Convenio.Text, "", ""))
 
         'BUSCA CODIGO DO BACEN DO CONVENIO.
 
@@ -153,6 +153,8 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
             ' Reset on every line so a value from the previous record is not carried into this
             ' one.
             CD_NOTA_FATURAMENTO = ""
+            VL_PARCELA_ORIGINAL_TITULO_AGRUPADO = ""
+            NR_CNPJ_CLIENTE = ""
 
             X_Boleto_Agrupado_CR = 0
 
@@ -242,7 +244,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                             End If
 
                             CD_CLIENTE = .Fields("CD_CLIENTE").Value
-                            VL_PARCELA_ORIGINAL_TITULO_AGRUPADO = .Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value
+                            VL_PARCELA_ORIGINAL_TITULO_AGRUPADO = .Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value.ToString
                             VL_SALDO = .Fields("VL_SALDO").Value
                             NR_PARCELA = .Fields("NR_PARCELA").Value
 
