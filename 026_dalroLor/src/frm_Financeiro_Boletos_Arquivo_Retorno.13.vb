@@ -107,7 +107,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
 
         frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tipo Data Baixa Título Arquivo Retorno."
         Application.DoEvents()
-        Dim Nr_Data_Baixa_Titulo_Arquivo_Retorno As Long = Funcoes.Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "NR_DATA_BAIXA_TITULO_ARQUIVO_RETORNO", "SEL_FINANCEIRO_BOLETOS_CONVENIOS", "CD_CONVENIO = " & txt_Convenio.Text, "", "")
+        Dim Nr_Data_Baixa_Titulo_Arquivo_Retorno As Long = Val(Funcoes.Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "NR_DATA_BAIXA_TITULO_ARQUIVO_RETORNO", "SEL_FINANCEIRO_BOLETOS_CONVENIOS", "CD_CONVENIO = " & txt_Convenio.Text, "", ""))
 
         frm_Principal.st_Status.Text = "Aguarde... Pesquisando Código Bacen do Convênio."
         Application.DoEvents()
@@ -143,6 +143,9 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                 ' record is not carried into this one.
                 Cd_Nota_Faturamento_Baixa = ""
                 X_Boleto_Agrupado_CR = 0
+                Nr_Numero_Nosso_Numero_Viacred = ""
+                VL_Titulo_Agrupado = ""
+                Nr_Numero_Documento_Viacred = ""
                 If Mid(FileContents, 1, 2) = "02" Then
 
                     Cod_Banco_Arquivo = Mid(FileContents, 77, 3)
@@ -256,7 +259,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                             End If
 
                             Cd_Cliente_Baixa = .Fields("CD_CLIENTE").Value
-                            VL_Titulo_Agrupado = .Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value
+                            VL_Titulo_Agrupado = If(IsDBNull(.Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value), "0", .Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value)
                             VL_Saldo_Titulo = .Fields("VL_SALDO").Value
                             Nr_Parcela_Titulo_Baixa = .Fields("NR_PARCELA").Value
 
