@@ -111,7 +111,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
         frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tipo Data Baixa Título Arquivo Retorno."
         Application.DoEvents()
 
-        Dim Vl_Nr_Data_Baixa_Titulo_Arquivo_Retorno As Long = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, (Me.Name), "NR_DATA_BAIXA_TITULO_ARQUIVO_RETORNO", "SEL_FINANCEIRO_BOLETOS_CONVENIOS", "CD_CONVENIO = " & txt_Convenio.Text, "", "")
+        Dim Vl_Nr_Data_Baixa_Titulo_Arquivo_Retorno As Long = Val(Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, (Me.Name), "NR_DATA_BAIXA_TITULO_ARQUIVO_RETORNO", "SEL_FINANCEIRO_BOLETOS_CONVENIOS", "CD_CONVENIO = " & txt_Convenio.Text, "", ""))
 
         frm_Principal.st_Status.Text = "Aguarde... Pesquisando Código Bacen do Convênio."
         Application.DoEvents()
@@ -125,6 +125,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
 
         If Not IsNumeric(Cd_Bacen_Convenio) Then
             MsgBox("O Codigo Bacen do Convênio não está configurado! Entre no Cadastro da Conta Corrente e Informe o Bacen.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+            arq_Arquivo_Retorno.Close()
             txt_Convenio.Focus()
             Exit Sub
         End If
@@ -142,6 +143,9 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
 
                 Pedido = ""
                 X_Boleto_Agrupado_CR = 0
+                Novo_Nosso_Numero = ""
+                Custo_Titulo = ""
+                St_Nro_Documento = ""
 
                 If Mid(Linha_Arquivo, 1, 2) = "02" Then
 
@@ -150,6 +154,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                     If Not Cod_Banco_Arquivo = Cd_Bacen_Convenio Then
                         MsgBox("O Arquivo de Retorno não Pertence ao Banco Configurado no Convênio." & vbNewLine & vbNewLine &
                                "Banco do Arquivo Retorno: " & Mid(Linha_Arquivo, 80, 15), MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                        arq_Arquivo_Retorno.Close()
                         Cursor = Cursors.Default
                         txt_Convenio.Focus()
                         Exit Sub
@@ -261,7 +266,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                             End If
 
                             Cliente = .Fields("CD_CLIENTE").Value
-                            Custo_Titulo = .Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value
+                            Custo_Titulo = If(IsDBNull(.Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value), "0", .Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value)
 
                             Saldo_Titulo = .Fields("VL_SALDO").Value
 
