@@ -96,7 +96,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
 
         frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tipo Data Baixa Título Arquivo Retorno."
         Application.DoEvents()
-        Dim Tp_Baixa_Data_Parcela_CR As Long = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "NR_DATA_BAIXA_TITULO_ARQUIVO_RETORNO", "SEL_FINANCEIRO_BOLETOS_CONVENIOS", "CD_CONVENIO = " & txt_Convenio.Text, "", "")
+        Dim Tp_Baixa_Data_Parcela_CR As Long = Val(Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "NR_DATA_BAIXA_TITULO_ARQUIVO_RETORNO", "SEL_FINANCEIRO_BOLETOS_CONVENIOS", "CD_CONVENIO = " & txt_Convenio.Text, "", ""))
 
         frm_Principal.st_Status.Text = "Aguarde... Pesquisando Código Bacen do Convênio."
         Application.DoEvents()
@@ -215,7 +215,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                                 Cd_Nota_Fiscal_CR = .Fields("CD_NOTA_FATURAMENTO").Value
                             End If
                             Nr_Carteira_ITU = .Fields("CD_CLIENTE").Value
-                            VL_Parcela_Original_Titulo_Agrupado = .Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value
+                            VL_Parcela_Original_Titulo_Agrupado = If(IsDBNull(.Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value), "0", .Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value)
                             VL_Saldo_Titulo_CR = .Fields("VL_SALDO").Value
                             Cd_Parcela_CR = .Fields("NR_PARCELA").Value
                             If .Fields("X_BOLETO_AGRUPADO").Value = True Then
@@ -223,6 +223,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                             End If
                         Else
                             VL_Saldo_Titulo_CR = ""
+                            VL_Parcela_Original_Titulo_Agrupado = "0"
                             Cd_Lancamento_CR = 0
                             Cd_Parcela_CR = 0
                         End If
