@@ -101,7 +101,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
       frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tipo Data Baixa Título Arquivo Retorno."
       System.Windows.Forms.Application.DoEvents()
 
-      X_Tipo_Data_Baixa = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "NR_DATA_BAIXA_TITULO_ARQUIVO_RETORNO", "SEL_FINANCEIRO_BOLETOS_CONVENIOS", "CD_CONVENIO = " & txt_Convenio.Text, "", "")
+      X_Tipo_Data_Baixa = Val(Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "NR_DATA_BAIXA_TITULO_ARQUIVO_RETORNO", "SEL_FINANCEIRO_BOLETOS_CONVENIOS", "CD_CONVENIO = " & txt_Convenio.Text, "", ""))
 
       frm_Principal.st_Status.Text = "Aguarde... Pesquisando Código Bacen do Convênio."
       System.Windows.Forms.Application.DoEvents()
@@ -110,6 +110,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
 
       If Not IsNumeric(Cod_Banco_Convenio) Then
         MsgBox("O Codigo Bacen do Convênio não está configurado! Entre no Cadastro da Conta Corrente e Informe o Bacen.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+        arquivoRetorno.Close()
         txt_Convenio.Focus()
         Exit Sub
       End If
@@ -130,6 +131,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
           ' Reset on every line so a previous record's invoice number or grouped flag is not
           ' carried into this one.
           NR_Nota_Fatura = ""
+          VL_AReceber_Original = ""
 
           X_Boleto_Agrupado_CR = 0
 
@@ -180,7 +182,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Saldo Título Código [ " + CD_LancamentoAReceber + " ]"
             System.Windows.Forms.Application.DoEvents()
 
-            If IsNumeric(CD_LancamentoAReceber) Then
+            If IsNumeric(CD_LancamentoAReceber) Or IsNumeric(Mid(Linha, 63, 10)) Then
               ' Montando Rst Titulos a Receber
               With Rst_Titulos_Receber
                 .ActiveConnection = CnBanco
@@ -219,7 +221,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                     NR_Nota_Fatura = .Fields("CD_NOTA_FATURAMENTO").Value
                   End If
                   CD_Cliente_AReceber = .Fields("CD_CLIENTE").Value
-                  VL_AReceber_Original = .Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value
+                  VL_AReceber_Original = If(IsDBNull(.Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value), "0", .Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value)
                   VL_AReceber = .Fields("VL_SALDO").Value
                   NR_Parcela_AReceber = .Fields("NR_PARCELA").Value
                   If .Fields("X_BOLETO_AGRUPADO").Value = True Then
