@@ -103,7 +103,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
         frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tipo Data Baixa Título Arquivo Retorno."
         Application.DoEvents()
 
-        Dim Tp_Data_Baixa_Convenio As Long = Busca_Campo_Tabela(MethodInfo.GetCurrentMethod.Name, Me.Name, "NR_DATA_BAIXA_TITULO_ARQUIVO_RETORNO", "SEL_FINANCEIRO_BOLETOS_CONVENIOS", "CD_CONVENIO = " & txt_Convenio.Text, "", "")
+        Dim Tp_Data_Baixa_Convenio As Long = Val(Busca_Campo_Tabela(MethodInfo.GetCurrentMethod.Name, Me.Name, "NR_DATA_BAIXA_TITULO_ARQUIVO_RETORNO", "SEL_FINANCEIRO_BOLETOS_CONVENIOS", "CD_CONVENIO = " & txt_Convenio.Text, "", ""))
 
         frm_Principal.st_Status.Text = "Aguarde... Pesquisando Código Bacen do Convênio."
         Application.DoEvents()
@@ -112,6 +112,8 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
 
         If Not IsNumeric(Cod_Banco_Convenio) Then
             MsgBox("O Codigo Bacen do Convênio não está configurado! Entre no Cadastro da Conta Corrente e Informe o Bacen.", MsgBoxStyle.Exclamation + MsgBoxStyle.ApplicationModal + MsgBoxStyle.OkOnly, My.Application.Info.Title)
+            sReceb.Close()
+            sReceb = Nothing
             txt_Convenio.Focus()
             Exit Sub
         End If
@@ -127,6 +129,8 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                 Me.Cursor = Cursors.WaitCursor
 
                 X_CD_NOTA_FATURAMENTO = ""
+                X_VL_PARCELA_ORIGINAL_TITULO_AGRUPADO = ""
+                X_CD_RETORNO_BANCO = ""
                 X_Boleto_Agrupado_CR = 0
 
                 If Mid(Reg, 1, 2) = "02" Then
@@ -135,6 +139,8 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                     If Cod_Banco_Arquivo <> Cod_Banco_Convenio Then
                         MsgBox("O Arquivo de Retorno não Pertence ao Banco Configurado no Convênio." & vbNewLine & vbNewLine & _
                            "Banco do Arquivo Retorno: " & Mid(Reg, 80, 15), MsgBoxStyle.Exclamation + MsgBoxStyle.ApplicationModal + MsgBoxStyle.OkOnly, My.Application.Info.Title)
+                        sReceb.Close()
+                        Me.Cursor = Cursors.Default
                         txt_Convenio.Focus()
                         Exit Sub
                     End If
@@ -201,7 +207,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                                 X_CD_LANCAMENTO = .Fields("CD_LANCAMENTO").Value
                                 If Not IsDBNull(.Fields("CD_NOTA_FATURAMENTO").Value) Then X_CD_NOTA_FATURAMENTO = .Fields("CD_NOTA_FATURAMENTO").Value
                                 X_CD_CLIENTE = .Fields("CD_CLIENTE").Value
-                                X_VL_PARCELA_ORIGINAL_TITULO_AGRUPADO = .Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value
+                                X_VL_PARCELA_ORIGINAL_TITULO_AGRUPADO = If(IsDBNull(.Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value), "0", .Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value)
                                 X_VL_SALDO = .Fields("VL_SALDO").Value
                                 X_NR_PARCELA = .Fields("NR_PARCELA").Value
 
