@@ -233,7 +233,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                         CD_LANCAMENTO = rst.Fields("CD_LANCAMENTO").Value
                         CD_PARCELA = rst.Fields("NR_PARCELA").Value
                         CD_CONVENIO = 1
-                        VL_PARCELA_ORIGINAL = rst.Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value
+                        VL_PARCELA_ORIGINAL = If(IsDBNull(rst.Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value), 0, rst.Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value)
                         VL_SALDO = rst.Fields("VL_SALDO").Value
                         If Not (IsDBNull(rst.Fields("CD_NOTA_FATURAMENTO").Value)) Then
                             CD_NOTA_FATURAMENTO = rst.Fields("CD_NOTA_FATURAMENTO").Value
@@ -300,7 +300,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                     sql.Append("VALUES ( ")
                     sql.Append(String.Format("          {0}, {1}, {2}, ", VL_PARCELA_ORIGINAL.ToString.Replace(",", "."), CD_LANCAMENTO, IIf(X_BOLETO_AGRUPADO, 1, 0)))
                     sql.Append(String.Format("          {0}, {1}, {2}, {3}, {4}, ", CD_PARCELA, CD_NOTA_FATURAMENTO, CD_CLIENTE, Variaveis.Codigo_Usuario, Funcoes.ToLong(CodigoRetornoBanco, 0)))
-                    sql.Append(String.Format("          {0}, '{1}', '{2}', ", Cd_Titulo, Mid(Ds_Conteudo_Arquivo, 127, 20).Trim.Replace("'", "''"), IIf(NR_NOSSO_NUMERO = 0, "NULL", NR_NOSSO_NUMERO.ToString)))
+                    sql.Append(String.Format("          {0}, '{1}', {2}, ", Cd_Titulo, Mid(Ds_Conteudo_Arquivo, 127, 20).Trim.Replace("'", "''"), IIf(NR_NOSSO_NUMERO = 0, "NULL", "'" & NR_NOSSO_NUMERO.ToString & "'")))
                     sql.Append(String.Format("          {0}, ", IIf(Ds_Data_Vencimento.Substring(0, 2) <> "00", String.Format(" CONVERT(DATETIME, '{0}', 3)", Ds_Data_Vencimento.Replace("'", "''")), "NULL")))
                     sql.Append(String.Format("          {0}, ", IIf(Ds_Data_Credito.Substring(0, 2) <> "00", String.Format(" CONVERT(DATETIME, '{0}', 3)", Ds_Data_Credito.Replace("'", "''")), "NULL")))
                     sql.Append(String.Format("          {0}, {1}, ", VL_TITULO.ToString.Replace(",", "."), VL_TARIFA_DESCONTA.ToString.Replace(",", ".")))
