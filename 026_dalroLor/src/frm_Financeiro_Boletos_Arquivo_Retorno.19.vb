@@ -116,7 +116,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
 
         Frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tipo Data Baixa Título Arquivo Retorno."
         Application.DoEvents()
-        Dim Tipo_Data_Baixa As Long = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "NR_DATA_BAIXA_TITULO_ARQUIVO_RETORNO", "SEL_FINANCEIRO_BOLETOS_CONVENIOS", "CD_CONVENIO = " + Me.txt_Convenio.Text, "", "")
+        Dim Tipo_Data_Baixa As Long = Val(Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "NR_DATA_BAIXA_TITULO_ARQUIVO_RETORNO", "SEL_FINANCEIRO_BOLETOS_CONVENIOS", "CD_CONVENIO = " + Me.txt_Convenio.Text, "", ""))
         Frm_Principal.st_Status.Text = "Aguarde... Pesquisando Código Bacen do Convênio."
         Application.DoEvents()
         Dim Cod_Bacen As String = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "NR_BANCO", "SEL_FINANCEIRO_BOLETOS_CONVENIOS", "CD_CONVENIO = " + Me.txt_Convenio.Text, "", "")
@@ -277,7 +277,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                                 ' parcel, or 0 when that field is blank. It runs at once, before
                                 ' the temporary row is written, and a later failure in this method
                                 ' does not undo it.
-                                ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS SET NR_NOSSO_NUMERO = " & If(Trim(Mid$(x_retorno, 63, 11)) = "", "0", Numero_Sql(Mid$(x_retorno, 63, 11))) & " WHERE (dbo.TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS.CD_LANCAMENTO = " & Numero_Sql(Nr_Lancamento) & ") AND (dbo.TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS.NR_PARCELA = " & Numero_Sql(Nr_Parcela) & ")")
+                                ConexaoBd.CnBanco.Execute("UPDATE DBO.TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS SET NR_NOSSO_NUMERO = " & If(Trim(Mid$(x_retorno, 63, 11)) = "", "0", Numero_Sql(Mid$(x_retorno, 63, 11))) & " WHERE (dbo.TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS.CD_LANCAMENTO = " & Numero_Sql(CStr(.Fields("CD_LANCAMENTO").Value)) & ") AND (dbo.TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS.NR_PARCELA = " & Numero_Sql(CStr(.Fields("NR_PARCELA").Value)) & ")")
                                 ' A blank slip number field is stored as 0.
                                 Nr_Boleto = IIf(Trim(Mid$(x_retorno, 63, 11)) = "", 0, Mid$(x_retorno, 63, 11))
                             Else
@@ -293,7 +293,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                             End If
 
                             Cd_Cliente = .Fields("CD_CLIENTE").Value
-                            Valor_Original_Agrupado = .Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value
+                            Valor_Original_Agrupado = If(IsDBNull(.Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value), "0", .Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value)
                             Histórico = .Fields("VL_SALDO").Value
                             Nr_Parcela = .Fields("NR_PARCELA").Value
                             If .Fields("X_BOLETO_AGRUPADO").Value = True Then
@@ -301,6 +301,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                             End If
                         Else
                             Histórico = ""
+                            Nr_Boleto = "" : Valor_Original_Agrupado = ""
                             Nr_Lancamento = 0
                             Nr_Parcela = 0
                         End If
@@ -351,6 +352,8 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                         Data = Replace(Mid$(x_retorno, 117, 8), "-", "")
                         Data = Replace(Data, "/", "")
                         If Not IsNumeric(Data) Then Data = 0
+                    Else
+                        Data = ""
                     End If
 
                     ' Occurrence 72 records a zero payment only when the motive code is "00".
