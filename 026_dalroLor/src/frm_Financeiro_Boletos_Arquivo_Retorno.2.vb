@@ -105,6 +105,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                                     Sql = String.Empty
 
                                     If .RecordCount > 0 Then
+                                        Dim Removidos As Integer = 0
                                         While .EOF = False
                                             frm_Principal.st_Status.Text = "Aguarde... Estorno Baixa Título Lançamento Nr.: " & TbAuxiliar2.Fields("CD_LANCAMENTO").Value & " Parcela.: " & TbAuxiliar2.Fields("NR_PARCELA").Value
                                             ' DoEvents lets the status text repaint during the
@@ -116,20 +117,24 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                                             ' 1 are deleted, so settlements entered by other means
                                             ' on the same installment survive, even though every
                                             ' settlement row of the installment is looped over.
-                                            CnBanco.Execute("DELETE FROM DBO.TBL_FINANCEIRO_TITULOS_ARECEBER_BAIXAS WHERE (X_BAIXADO_RETORNO_BOLETO = 1) AND (CD_LANCAMENTO = " & TbAuxiliar2.Fields("CD_LANCAMENTO").Value & ") AND (NR_PARCELA = " & TbAuxiliar2.Fields("NR_PARCELA").Value & ") AND (CD_ITEM = " & TbAuxiliar2.Fields("CD_ITEM").Value & ")")
+                                            Dim Afetados As Object = Nothing
+                                            CnBanco.Execute("DELETE FROM DBO.TBL_FINANCEIRO_TITULOS_ARECEBER_BAIXAS WHERE (X_BAIXADO_RETORNO_BOLETO = 1) AND (CD_LANCAMENTO = " & TbAuxiliar2.Fields("CD_LANCAMENTO").Value & ") AND (NR_PARCELA = " & TbAuxiliar2.Fields("NR_PARCELA").Value & ") AND (CD_ITEM = " & TbAuxiliar2.Fields("CD_ITEM").Value & ")", Afetados)
+                                            Removidos += CInt(Afetados)
 
                                             .MoveNext()
                                         End While
                                         frm_Principal.st_Status.Text = "Aguarde... Excluindo Lançamento Temporário."
                                         Application.DoEvents()
 
-                                        ' The temporary return row is removed only when the
-                                        ' installment had at least one settlement row. Otherwise
+                                        ' The temporary return row is removed only when at least
+                                        ' one settlement from the return file was deleted. Otherwise
                                         ' it stays in the grid. It is scoped to the current user
                                         ' so other users' imports are untouched.
-                                        CnBanco.Execute("DELETE FROM DBO.TMP_FINANCEIRO_BOLETOS_RETORNO WHERE (CD_RETORNO = " & dgv_Titulos.Rows(i).Cells("CD_RETORNO").Value & ") AND (CD_USUARIO = " & Codigo_Usuario & ")")
+                                        If Removidos > 0 Then
+                                            CnBanco.Execute("DELETE FROM DBO.TMP_FINANCEIRO_BOLETOS_RETORNO WHERE (CD_RETORNO = " & dgv_Titulos.Rows(i).Cells("CD_RETORNO").Value & ") AND (CD_USUARIO = " & Codigo_Usuario & ")")
 
-                                        Estornado = True
+                                            Estornado = True
+                                        End If
                                     End If
 
                                 End With
