@@ -41,7 +41,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
 
         End If
 
-        If CDbl(Mid(strLine, 143, 1)) <> 2 Then
+        If Mid(strLine, 143, 1) <> "2" Then
             MsgBox("Arquivo Selecionado não é de Retorno!" & vbCrLf _
                        & "Posição 143 deve ser igual à Dois (2)." & vbCrLf _
                        & "Valor Encontrado: " & Mid(strLine, 143, 1), MsgBoxStyle.Exclamation, My.Application.Info.Title)
@@ -101,7 +101,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
 
         Dim Tipo_Data_Baixa_Titulo As Long
 
-        Tipo_Data_Baixa_Titulo = Busca_Campo_Tabela(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, "NR_DATA_BAIXA_TITULO_ARQUIVO_RETORNO", "SEL_FINANCEIRO_BOLETOS_CONVENIOS", "CD_CONVENIO = " & txt_Convenio.Text, "", "")
+        Tipo_Data_Baixa_Titulo = Val(Busca_Campo_Tabela(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, "NR_DATA_BAIXA_TITULO_ARQUIVO_RETORNO", "SEL_FINANCEIRO_BOLETOS_CONVENIOS", "CD_CONVENIO = " & txt_Convenio.Text, "", ""))
 
         'Label - Código Bacen do Convênio
         frm_Principal.st_Status.Text = "Aguarde... Pesquisando Código Bacen do Convênio."
@@ -121,6 +121,8 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
 
         If Not IsNumeric(Cd_Banco_Convenio) Then
             MsgBox("O Codigo Bacen do Convênio não está configurado! Entre no Cadastro da Conta Corrente e Informe o Bacen.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+            Reader.Close()
+            Reader = Nothing
             txt_Convenio.Focus()
 
             Exit Sub
@@ -150,6 +152,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                     If Not Cod_Banco_Arquivo = Cd_Banco_Convenio Then
                         MsgBox("O Arquivo de Retorno não Pertence ao Banco Configurado no Convênio." & vbCrLf & vbCrLf & "Banco do Arquivo Retorno: " & Mid(strLine, 80, 15), MsgBoxStyle.Exclamation, My.Application.Info.Title)
                         Me.Cursor = Cursors.Default
+                        Reader.Close()
                         txt_Convenio.Focus()
                         Exit Sub
                     End If
@@ -174,9 +177,9 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
 
                         If Trim(Mid(strLine, 59, 15)) <> "" Then
 
-                            NumTmp2 = Replace(Mid(strLine, 59, 15), "-", "0")
-                            NumTmp2 = Replace(Mid(strLine, 59, 15), "/", "0")
                             NumTmp2 = Mid(Trim(strLine), 59, 13)
+                            NumTmp2 = Replace(NumTmp2, "-", "0")
+                            NumTmp2 = Replace(NumTmp2, "/", "0")
 
                         End If
 
@@ -195,7 +198,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
 
                             If Not CBool(Geranossonumero) Then
                                 'Se o Parametro de Geração do Arquivo estiver False. Significa que Dado veio Correto. Pesquiso Sem Complementar
-                                If IsNumeric(Cd_Lancamento) Then
+                                If IsNumeric(Mid(strLine, 108, 6)) Then
                                     sSQL = "SELECT dbo.TBL_FINANCEIRO_TITULOS_ARECEBER.CD_LANCAMENTO, dbo.TBL_FINANCEIRO_TITULOS_ARECEBER.NR_DOCUMENTO, " & _
                                         "dbo.TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS.DT_VENCIMENTO, dbo.TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS.NR_NOSSO_NUMERO, " & _
                                         "dbo.TBL_FINANCEIRO_TITULOS_ARECEBER.CD_NOTA_FATURAMENTO, dbo.TBL_FINANCEIRO_TITULOS_ARECEBER.CD_CLIENTE, " & _
@@ -252,7 +255,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
 
                                 Cd_Cliente = .Fields("CD_CLIENTE").Value
 
-                                NumTmp6 = .Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value
+                                NumTmp6 = If(IsDBNull(.Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value), "0", .Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value)
 
                                 VL_SALDO = .Fields("VL_SALDO").Value
 
@@ -276,6 +279,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
 
                             Else
                                 VL_SALDO = ""
+                                NumTmp6 = "0"
                                 Cd_Lancamento = 0
                                 Parcela_Bancaria_CP = 0
                             End If
