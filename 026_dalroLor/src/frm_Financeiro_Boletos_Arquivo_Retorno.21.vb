@@ -127,7 +127,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
         'Pesquisa Tipo Data Baixa Arquivo Retorno, Crédito Baixa
         frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tipo Data Baixa Título Arquivo Retorno."
         Application.DoEvents()
-        Tipo_Data_Baixa_Titulo_Arquivo_Retorno = CLng(Funcoes.Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "NR_DATA_BAIXA_TITULO_ARQUIVO_RETORNO", "SEL_FINANCEIRO_BOLETOS_CONVENIOS", "CD_CONVENIO = " & Me.txt_Convenio.Text, "", ""))
+        Tipo_Data_Baixa_Titulo_Arquivo_Retorno = CLng(Val(Funcoes.Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "NR_DATA_BAIXA_TITULO_ARQUIVO_RETORNO", "SEL_FINANCEIRO_BOLETOS_CONVENIOS", "CD_CONVENIO = " & Me.txt_Convenio.Text, "", "")))
 
         'Pesquisa Código do Banco no Convênio para Validar o Arquivo Retorno.
         frm_Principal.st_Status.Text = "Aguarde... Pesquisando Código Bacen do Convênio."
@@ -164,6 +164,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                 ' These two are cleared for each record, so a null invoice or a non-grouped
                 ' instalment does not inherit the previous record's value.
                 X_Boleto_Agrupado_CR = 0
+                VL_PARCELA_ORIGINAL_TITULO_AGRUPADO = ""
 
                 'No Caso do Mercantil Não Tem Box de Prefixo pois o Prefixo já é Enviado no Nosso Número!
 
@@ -191,7 +192,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                     Dt_Mov_Crebito_Banco_Ano = (Mid(StringLeitura_Retorno, 147, 2))
                     ' The credit date is read year first from positions 147-152 and later joined
                     ' as day, month, year. Example: "250314" gives year "25", month "03", day
-                    ' "14", sent as "140325". The occurrence date at 296-301 is split the same
+                    ' "14", sent as "14/03/25". The occurrence date at 296-301 is split the same
                     ' way, and a day of "00" stages either date as NULL.
                     Dt_Mov_Crebito_Banco_Mes = (Mid(StringLeitura_Retorno, 149, 2))
                     Dt_Mov_Crebito_Banco_Dia = (Mid(StringLeitura_Retorno, 151, 2))
@@ -280,7 +281,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
 
                                 Cod_Cliente = .Fields("CD_CLIENTE").Value
 
-                                VL_PARCELA_ORIGINAL_TITULO_AGRUPADO = .Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value
+                                VL_PARCELA_ORIGINAL_TITULO_AGRUPADO = If(IsDBNull(.Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value), "0", .Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value)
 
                                 VL_SALDO = .Fields("VL_SALDO").Value
 
@@ -330,7 +331,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                     ' The paid amount is the sum of positions 202-214 and 280-292. Turning the
                     ' Double back into text follows the current culture and can give a comma,
                     ' which the next line turns into the point the SQL needs.
-                    VL_PAGO = CDbl(VL_PAGO) + CDbl(Vl_Parte2)
+                    VL_PAGO = Val(VL_PAGO) + Val(Vl_Parte2)
                     VL_PAGO = Replace(VL_PAGO, ",", ".")
 
                     ' Blank or malformed amount fields fall back to zero instead of failing the
@@ -409,8 +410,8 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                                     IIf(IsNumeric(Replace(Mid(StringLeitura_Retorno, 117, 8), "-", "")), Replace(Mid(StringLeitura_Retorno, 117, 8), "-", ""), 0) & ", '" & _
                                     Replace(Mid(StringLeitura_Retorno, 127, 20), "'", "''") & "', '" & _
                                     Replace(Mid(StringLeitura_Retorno, 77, 4), "'", "''") & "', " & _
-                                    IIf(Trim(Dt_Mov_Crebito_Banco_Dia) <> "00", " CONVERT(DATETIME, '" & Replace(Dt_Mov_Crebito_Banco_Dia & Dt_Mov_Crebito_Banco_Mes & Dt_Mov_Crebito_Banco_Ano, "'", "''") & "', 102), ", "NULL,") & _
-                                    IIf(Trim(Dt_Mov_Banco_Dia_Ocorr) <> "00", " CONVERT(DATETIME, '" & Replace(Dt_Mov_Banco_Dia_Ocorr & Dt_Mov_Banco_Mes_Ocorr & Dt_Mov_Banco_Ano_Ocorr, "'", "''") & "', 102), ", "NULL,") & _
+                                    IIf(Trim(Dt_Mov_Crebito_Banco_Dia) <> "00", " CONVERT(DATETIME, '" & Replace(Dt_Mov_Crebito_Banco_Dia & "/" & Dt_Mov_Crebito_Banco_Mes & "/" & Dt_Mov_Crebito_Banco_Ano, "'", "''") & "', 3), ", "NULL,") & _
+                                    IIf(Trim(Dt_Mov_Banco_Dia_Ocorr) <> "00", " CONVERT(DATETIME, '" & Replace(Dt_Mov_Banco_Dia_Ocorr & "/" & Dt_Mov_Banco_Mes_Ocorr & "/" & Dt_Mov_Banco_Ano_Ocorr, "'", "''") & "', 3), ", "NULL,") & _
                                     Valor_Sql(Vl_Desp_Bancarias) & ", " & _
                                     Valor_Sql(Vl_Parte1) & ", " & _
                                     Valor_Sql(Replace(VL_DESCONTO, ",", ".")) & ", " & _
