@@ -100,6 +100,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
 
         If Not IsNumeric(Banco_Carteira) Then
             MsgBox("O Codigo Bacen do Convênio não está configurado! Entre no Cadastro da Conta Corrente e Informe o Bacen.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+            arquivo.Close()
             txt_Convenio.Focus()
             Exit Sub
         End If
@@ -172,7 +173,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
 
                             If Cod_Carteira = 11 Then     'carteira da CAIXA com 11 conf documentação
 
-                                If IsNumeric(CD_Lancamento) And IsNumeric(CD_Parcela) Then
+                                If IsNumeric(Mid(Linha, 40, 6)) And IsNumeric(CD_Parcela) Then
                                     Ds_SQL = "SELECT dbo.TBL_FINANCEIRO_TITULOS_ARECEBER.CD_LANCAMENTO, dbo.TBL_FINANCEIRO_TITULOS_ARECEBER.CD_NOTA_FATURAMENTO, dbo.TBL_FINANCEIRO_TITULOS_ARECEBER.CD_CLIENTE, dbo.TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS.VL_SALDO, dbo.TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS.VL_PARCELA_ORIGINAL_TITULO_AGRUPADO, dbo.TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS.X_BOLETO_AGRUPADO, dbo.TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS.NR_PARCELA FROM dbo.TBL_FINANCEIRO_TITULOS_ARECEBER INNER JOIN dbo.TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS ON dbo.TBL_FINANCEIRO_TITULOS_ARECEBER.CD_LANCAMENTO = dbo.TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS.CD_LANCAMENTO WHERE (dbo.TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS.CD_LANCAMENTO = " & Numero_SQL(CD_Lancamento) & ") AND (dbo.TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS.NR_PARCELA = " & Numero_SQL(CD_Parcela) & ") AND (dbo.TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS.CD_CONVENIO = " & txt_Convenio.Text & ")"
 
                                 Else
@@ -182,7 +183,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
 
                             Else
 
-                                If IsNumeric(CD_Lancamento) And IsNumeric(CD_Parcela) Then
+                                If IsNumeric(Mid(Linha, 40, 6)) And IsNumeric(CD_Parcela) Then
                                     Ds_SQL = "SELECT dbo.TBL_FINANCEIRO_TITULOS_ARECEBER.CD_LANCAMENTO, dbo.TBL_FINANCEIRO_TITULOS_ARECEBER.CD_NOTA_FATURAMENTO, dbo.TBL_FINANCEIRO_TITULOS_ARECEBER.CD_CLIENTE, dbo.TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS.VL_SALDO, dbo.TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS.VL_PARCELA_ORIGINAL_TITULO_AGRUPADO, dbo.TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS.X_BOLETO_AGRUPADO, dbo.TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS.NR_PARCELA FROM dbo.TBL_FINANCEIRO_TITULOS_ARECEBER INNER JOIN dbo.TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS ON dbo.TBL_FINANCEIRO_TITULOS_ARECEBER.CD_LANCAMENTO = dbo.TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS.CD_LANCAMENTO WHERE (dbo.TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS.CD_LANCAMENTO = " & Numero_SQL(CD_Lancamento) & ") AND (dbo.TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS.NR_PARCELA = " & Numero_SQL(CD_Parcela) & ") AND (dbo.TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS.CD_CONVENIO = " & txt_Convenio.Text & ")"
 
                                 Else
@@ -221,7 +222,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                                     Cod_Nota = .Fields("CD_NOTA_FATURAMENTO").Value
                                 End If
                                 Cod_Cliente = .Fields("CD_CLIENTE").Value
-                                VL_Parcela_Original_Titulo_Agrupado = .Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value
+                                VL_Parcela_Original_Titulo_Agrupado = If(IsDBNull(.Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value), "0", .Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value)
                                 VL_Saldo_Titulo_CR = .Fields("VL_SALDO").Value
                                 CD_Parcela = .Fields("NR_PARCELA").Value
                                 If .Fields("X_BOLETO_AGRUPADO").Value = True Then
@@ -230,6 +231,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
 
                             Else
                                 VL_Saldo_Titulo_CR = ""
+                                VL_Parcela_Original_Titulo_Agrupado = ""
                                 CD_Lancamento = 0
                                 CD_Parcela = 0
                             End If
@@ -313,6 +315,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
 
         Catch ex As Exception
             arquivo.Close()
+            Fechar_Recordset(rs)
             Me.Cursor = Cursors.Default
             Call Trata_Erros((ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name), Me.Name, Nothing)
         End Try
