@@ -40,6 +40,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                 Else
                     CodigoFilialBaixa = Codigo_Filial
                 End If
+                Fechar_Recordset(RsFilial)
             End With
         Catch ex As Exception
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
@@ -262,13 +263,10 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                     ' Usa_Controle_Conta_Corrente.
                     If Codigo_Usuario <> 0 Then
                         If Usa_Controle_Conta_Corrente = 0 Then
-                            ' AND binds tighter than OR in SQL, so an active account with
-                            ' X_EXIBIR_TODAS_FILIAIS = 1 passes whatever its branch and company
-                            ' are. Every other account must match both Codigo_Filial and
-                            ' Codigo_Empresa. Adding parentheses around the branch and company
-                            ' test would change which accounts are accepted.
+                            ' An active account of Codigo_Empresa passes when it matches
+                            ' Codigo_Filial or has X_EXIBIR_TODAS_FILIAIS = 1.
                             sql = "SELECT DS_CONTA_CORRENTE FROM DBO.SEL_FINANCEIRO_CONTA_CORRENTE " & _
-                                   "WHERE (X_ATIVO = 1) AND (CD_CONTA_CORRENTE = " & txt_Conta_Corrente.Text & ") AND (CD_FILIAL = " & Codigo_Filial & " AND CD_EMPRESA = " & Codigo_Empresa & " OR X_EXIBIR_TODAS_FILIAIS = 1)"
+                                   "WHERE (X_ATIVO = 1) AND (CD_CONTA_CORRENTE = " & txt_Conta_Corrente.Text & ") AND (CD_FILIAL = " & Codigo_Filial & " OR X_EXIBIR_TODAS_FILIAIS = 1) AND (CD_EMPRESA = " & Codigo_Empresa & ")"
                         Else
                             ' A numeric Cod_Grupo_Usuario checks access by group; otherwise access
                             ' is checked per user. Both queries limit the account to the current
