@@ -122,13 +122,13 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
         Application.DoEvents()
 
         'Carregar Tipo_Data_Baixa_Titulo_Arquivo_Retorno Baixa do Título Conforme Configuração do Convênio
-        Tipo_Data_Baixa_Titulo_Arquivo_Retorno = Busca_Campo_Tabela(MethodInfo.GetCurrentMethod().Name,
+        Tipo_Data_Baixa_Titulo_Arquivo_Retorno = Val(Busca_Campo_Tabela(MethodInfo.GetCurrentMethod().Name,
                                                                     Name,
                                                                     "NR_DATA_BAIXA_TITULO_ARQUIVO_RETORNO",
                                                                     "SEL_FINANCEIRO_BOLETOS_CONVENIOS",
                                                                     "CD_CONVENIO = " & txt_Convenio.Text,
                                                                     "",
-                                                                    "")
+                                                                    ""))
 
         'Carregar Código Bacen do Convênio
         frm_Principal.st_Status.Text = "Aguarde... Pesquisando Código Bacen do Convênio."
@@ -339,7 +339,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                                 CD_NOTA_FATURAMENTO_NF = .Fields("CD_NOTA_FATURAMENTO").Value
                             End If
                             Cd_Cliente_Parcela = .Fields("CD_CLIENTE").Value
-                            Vl_Saldo_Parcela_Original_Titulo_Agrupado = .Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value
+                            Vl_Saldo_Parcela_Original_Titulo_Agrupado = If(IsDBNull(.Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value), "0", .Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value)
                             Vl_Saldo_Parcela = .Fields("VL_SALDO").Value
                             Nr_Parcela_Arquivo = .Fields("NR_PARCELA").Value
                             If .Fields("X_BOLETO_AGRUPADO").Value = True Then
@@ -347,6 +347,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                             End If
                         Else
                             Vl_Saldo_Parcela = ""
+                            Vl_Saldo_Parcela_Original_Titulo_Agrupado = ""
                             CD_LANCAMENTO_Parcela = 0
                             Nr_Parcela_Arquivo = 0
                         End If
