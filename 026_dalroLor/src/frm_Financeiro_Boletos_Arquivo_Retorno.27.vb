@@ -55,8 +55,8 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
         Dim X_Valor_Parcela_Agrupadade As String = String.Empty
 
         frm_Principal.St_Status.Text = ("Aguarde... Pesquisando Tipo Data Baixa Título Arquivo Retorno.") : Application.DoEvents()
-        Dim X_Nr_Data_Baixa_Titulo_Arquivo_Retorno As Long = Busca_Campo_Tabela(System.Reflection.MethodInfo.GetCurrentMethod().Name,
-        Me.Name, "NR_DATA_BAIXA_TITULO_ARQUIVO_RETORNO", "SEL_FINANCEIRO_BOLETOS_CONVENIOS", "CD_CONVENIO = " & txt_Convenio.Text, "", "")
+        Dim X_Nr_Data_Baixa_Titulo_Arquivo_Retorno As Long = Val(Busca_Campo_Tabela(System.Reflection.MethodInfo.GetCurrentMethod().Name,
+        Me.Name, "NR_DATA_BAIXA_TITULO_ARQUIVO_RETORNO", "SEL_FINANCEIRO_BOLETOS_CONVENIOS", "CD_CONVENIO = " & txt_Convenio.Text, "", ""))
 
         frm_Principal.St_Status.Text = ("Aguarde... Pesquisando Código Bacen do Convênio.") : Application.DoEvents()
         Dim X_Cod_Bacen As String = Busca_Campo_Tabela(System.Reflection.MethodInfo.GetCurrentMethod().Name,
@@ -68,7 +68,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
 
         If Not IsNumeric(X_Cod_Bacen) Then
             MsgBox("O Codigo Bacen do Convênio não está configurado! Entre no Cadastro da Conta Corrente e Informe o Bacen.",
-                   MsgBoxStyle.Exclamation, My.Application.Info.Title) : txt_Convenio.Focus() : Exit Sub
+                   MsgBoxStyle.Exclamation, My.Application.Info.Title) : VAR_OBJ_LEITOR.Close() : txt_Convenio.Focus() : Exit Sub
         End If
 
         Dim X_Localizado As Boolean
@@ -200,7 +200,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                         Seu_Numero = DbAberto.Fields("CD_LANCAMENTO").Value
                         If Not IsDBNull(DbAberto.Fields("CD_NOTA_FATURAMENTO").Value) Then X_Parametro_Retorno = DbAberto.Fields("CD_NOTA_FATURAMENTO").Value
                         VAR_CODIGO_CLIENTE = DbAberto.Fields("CD_CLIENTE").Value
-                        X_Valor_Parcela_Agrupadade = DbAberto.Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value
+                        X_Valor_Parcela_Agrupadade = If(IsDBNull(DbAberto.Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value), "0", DbAberto.Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value)
                         X_Saldo_Titulo = DbAberto.Fields("VL_SALDO").Value
                         Parcela = DbAberto.Fields("NR_PARCELA").Value
 
@@ -211,6 +211,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                     Else
 
                         X_Saldo_Titulo = ""
+                        X_Valor_Parcela_Agrupadade = ""
                         Seu_Numero = 0
                         Parcela = 0
                         X_Localizado = False
