@@ -113,7 +113,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
         frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tipo Data Baixa Título Arquivo Retorno."
         Application.DoEvents()
         ' Decides where the occurrence date is taken from when the file leaves it as zeros.
-        Dim Tp_Data_Baixa_Titulo_Arquivo_Retorno As Long = Busca_Campo_Tabela(MethodBase.GetCurrentMethod().Name, Me.Name, "NR_DATA_BAIXA_TITULO_ARQUIVO_RETORNO", "SEL_FINANCEIRO_BOLETOS_CONVENIOS", "CD_CONVENIO = " & txt_Convenio.Text, "", "")
+        Dim Tp_Data_Baixa_Titulo_Arquivo_Retorno As Long = Val(Busca_Campo_Tabela(MethodBase.GetCurrentMethod().Name, Me.Name, "NR_DATA_BAIXA_TITULO_ARQUIVO_RETORNO", "SEL_FINANCEIRO_BOLETOS_CONVENIOS", "CD_CONVENIO = " & txt_Convenio.Text, "", ""))
 
         frm_Principal.st_Status.Text = "Aguarde... Pesquisando Código Bacen do Convênio."
         Application.DoEvents()
@@ -319,11 +319,6 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                                             Nr_Nosso_Numero = Mid(strLinha, 63, 10) & 1
                                         End If
 
-                                        Nr_Nosso_Numero = IIf( _
-                                          Trim(Mid(strLinha, 63, 11)) = "",
-                                          0,
-                                          Mid(strLinha, 63, 11))
-
                                         Ds_SQL = "SELECT dbo.TBL_FINANCEIRO_TITULOS_ARECEBER.CD_LANCAMENTO, " &
                                                  "dbo.TBL_FINANCEIRO_TITULOS_ARECEBER.CD_NOTA_FATURAMENTO, " &
                                                  "dbo.TBL_FINANCEIRO_TITULOS_ARECEBER.CD_CLIENTE, " &
@@ -378,7 +373,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
 
                             Cod_Cliente = rst.Fields("CD_CLIENTE").Value
 
-                            Vl_Tarifa = rst.Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value
+                            Vl_Tarifa = If(IsDBNull(rst.Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value), "0", rst.Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value)
 
                             Ds_Saldo_Titulo = rst.Fields("VL_SALDO").Value
 
@@ -391,6 +386,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                         Else
 
                             Ds_Saldo_Titulo = ""
+                            Vl_Tarifa = ""
                             Cod_Lancamento = 0
                             Nr_Parcela = 0
 
@@ -526,7 +522,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                                     IIf(System.Text.RegularExpressions.Regex.Replace(Mid(strLinha, 109, 2), "[^\d]", "") = "",
                                         0,
                                         System.Text.RegularExpressions.Regex.Replace(Mid(strLinha, 109, 2), "[^\d]", "")) & ", " &
-                                    IIf(Trim(Mid(strLinha, 117, 8)) = "",
+                                    IIf(System.Text.RegularExpressions.Regex.Replace(Mid(strLinha, 117, 8), "[^\d]", "") = "",
                                         0,
                                         String.Join(Nothing, System.Text.RegularExpressions.Regex.Split(Mid(strLinha, 117, 8), "[^\d]"))) & ", '" & Replace(Mid(strLinha, 127, 20), "'", "''") & "', '" & Replace(Nr_Nosso_Numero, "'", "''") & "', " &
                                     IIf(Trim(Ds_Ano_Credito) <> "00",
