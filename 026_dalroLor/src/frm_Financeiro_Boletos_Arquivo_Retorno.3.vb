@@ -121,10 +121,10 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
 
                     ' Pegar apenas números para execução do script ABAIXO
 
-                    Ds_Aux_BB = String.Concat(Of Char)(Ds_Aux_BB?.Where(Function(c) "0123456789".Contains(c)))
+                    Ds_Aux_BB = String.Concat(Of Char)(If(Ds_Aux_BB, String.Empty).Where(Function(c) "0123456789".Contains(c)))
                     ' Keeps only the digits, so a cell such as " 06-Liq" becomes "06" before the
                     ' check compares codes.
-                    Motivo = String.Concat(Of Char)(Motivo?.Where(Function(c) "0123456789".Contains(c)))
+                    Motivo = String.Concat(Of Char)(If(Motivo, String.Empty).Where(Function(c) "0123456789".Contains(c)))
 
                     ' *************************************************************************************************************************
 
