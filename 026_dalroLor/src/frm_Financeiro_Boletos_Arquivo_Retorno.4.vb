@@ -137,7 +137,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
         '//Solicitar Data de Baixa do Arquivo no Banco de Dados
         frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tipo Data Baixa Título Arquivo Retorno."
         Application.DoEvents()
-        Nr_Data_Baixa_Titulo_Arquivo_Retorno = Busca_Campo_Tabela(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "NR_DATA_BAIXA_TITULO_ARQUIVO_RETORNO", "SEL_FINANCEIRO_BOLETOS_CONVENIOS", "CD_CONVENIO = " & txt_Convenio.Text, "", "")
+        Nr_Data_Baixa_Titulo_Arquivo_Retorno = Val(Busca_Campo_Tabela(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "NR_DATA_BAIXA_TITULO_ARQUIVO_RETORNO", "SEL_FINANCEIRO_BOLETOS_CONVENIOS", "CD_CONVENIO = " & txt_Convenio.Text, "", ""))
 
         '//Solicitar Código Bacen do Convênio Selecionado no comboBox
         frm_Principal.st_Status.Text = "Aguarde... Pesquisando Código Bacen do Convênio."
@@ -168,6 +168,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
             Do While Linha IsNot Nothing
 
                 X_NF = ""
+                Vl_Parcela_Original_Agrupado = ""
                 X_Boleto_Agrupado_CR = 0
 
                 If Mid(Linha, 1, 2) = "02" Then
@@ -256,7 +257,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                                 X_NF = .Fields("CD_NOTA_FATURAMENTO").Value
                             End If
                             Nr_Cod_Empresa = .Fields("CD_CLIENTE").Value
-                            Vl_Parcela_Original_Agrupado = .Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value
+                            Vl_Parcela_Original_Agrupado = .Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value.ToString
                             Vl_CR_Ch_Inteiro = .Fields("VL_SALDO").Value
                             CR_Sequencia = .Fields("NR_PARCELA").Value
 
@@ -339,6 +340,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
             Arquivo.Close()
+            Fechar_Recordset(Rs)
             Me.Cursor = Windows.Forms.Cursors.Default
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
