@@ -115,7 +115,8 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
         Application.DoEvents()
         ' A value of 1 makes detail records take the write-off date from columns 111-116 instead
         ' of 296-301.
-        Dim S_Data_Baixa_Titulo As Long = CLng(Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "NR_DATA_BAIXA_TITULO_ARQUIVO_RETORNO", "SEL_FINANCEIRO_BOLETOS_CONVENIOS", "CD_CONVENIO = " & txt_Convenio.Text, "", ""))
+        Dim Ds_Data_Baixa_Titulo As String = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "NR_DATA_BAIXA_TITULO_ARQUIVO_RETORNO", "SEL_FINANCEIRO_BOLETOS_CONVENIOS", "CD_CONVENIO = " & txt_Convenio.Text, "", "")
+        Dim S_Data_Baixa_Titulo As Long = If(IsNumeric(Ds_Data_Baixa_Titulo), CLng(Ds_Data_Baixa_Titulo), 0)
 
         frm_Principal.st_Status.Text = "Aguarde... Pesquisando Código Bacen do Convênio."
         Application.DoEvents()
@@ -147,6 +148,8 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                 ' The grouped-slip flag is per record, so it is reset before each line; only a
                 ' matched installment sets it back to 1.
                 X_Boleto_Agrupado_CR = 0
+                X_Baixado = False
+                Vl_Parcela = ""
 
                 ' This compares strings, so the bank code at columns 77-79 must match the
                 ' configured code exactly, leading zeros included.
@@ -267,7 +270,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                             End If
 
                             CD_Cliente = .Fields("CD_CLIENTE").Value
-                            Vl_Parcela = .Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value
+                            Vl_Parcela = .Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value.ToString
                             Vl_Saldo = .Fields("VL_SALDO").Value
                             Nr_Parcela = .Fields("NR_PARCELA").Value
                             X_Baixado = Tb_Boleto_Financeiro.Fields("X_BAIXADO").Value
@@ -339,7 +342,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                                 End If
 
                                 CD_Cliente = .Fields("CD_CLIENTE").Value
-                                Vl_Parcela = .Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value
+                                Vl_Parcela = .Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value.ToString
                                 Vl_Saldo = .Fields("VL_SALDO").Value
                                 Nr_Parcela = .Fields("NR_PARCELA").Value
                                 X_Baixado = Tb_Boleto_Financeiro.Fields("X_BAIXADO").Value
