@@ -122,10 +122,10 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
 
         Dim Nr_Data_Baixa_Titulo_Arquivo As Long
         Nr_Data_Baixa_Titulo_Arquivo = _
-            Busca_Campo_Tabela(MethodInfo.GetCurrentMethod.Name, Me.Name, _
+            Val(Busca_Campo_Tabela(MethodInfo.GetCurrentMethod.Name, Me.Name, _
                         "NR_DATA_BAIXA_TITULO_ARQUIVO_RETORNO", _
                         "SEL_FINANCEIRO_BOLETOS_CONVENIOS", _
-                        "CD_CONVENIO = " & txt_Convenio.Text, "", "")
+                        "CD_CONVENIO = " & txt_Convenio.Text, "", ""))
 
         frm_Principal.st_Status.Text = "Aguarde... Pesquisando Código Bacen do Convênio."
         Application.DoEvents()
@@ -171,6 +171,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                 ' grouped or with a billing note. Without the reset, a value from the previous
                 ' slip would carry over.
                 Nr_Notafaturamentox = ""
+                Vl_Parcela_Orig_Agrupado = ""
                 X_Boleto_Agrupado_CR = 0
 
                 ' A header line starts with "02". Its bank code in columns 77-79 is compared as
@@ -249,7 +250,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                                 End If
 
                                 Cd_Clientex = .Fields("CD_CLIENTE").Value
-                                Vl_Parcela_Orig_Agrupado = .Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value
+                                Vl_Parcela_Orig_Agrupado = .Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value.ToString
                                 Vl_Saldox = .Fields("VL_SALDO").Value
                                 Nr_Documentox = .Fields("NR_PARCELA").Value
                                 If .Fields("X_BOLETO_AGRUPADO").Value = True Then X_Boleto_Agrupado_CR = 1
