@@ -110,7 +110,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
         frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tipo Data Baixa Título Arquivo Retorno."
         Application.DoEvents()
 
-        Dim Nr_Data_Baixa As Long = CLng(Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "NR_DATA_BAIXA_TITULO_ARQUIVO_RETORNO", "SEL_FINANCEIRO_BOLETOS_CONVENIOS", "CD_CONVENIO = " & txt_Convenio.Text, "", ""))
+        Dim Nr_Data_Baixa As Long = Val(Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "NR_DATA_BAIXA_TITULO_ARQUIVO_RETORNO", "SEL_FINANCEIRO_BOLETOS_CONVENIOS", "CD_CONVENIO = " & txt_Convenio.Text, "", ""))
 
         frm_Principal.st_Status.Text = "Aguarde... Pesquisando Código Bacen do Convênio."
         Application.DoEvents()
@@ -145,6 +145,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                 Me.Cursor = Cursors.WaitCursor
 
                 Cd_Nota_Faturamento = ""
+                Vl_Boleto_Agrupado = ""
                 ' This flag is reset for each line and set to 1 only by a matched installment
                 ' flagged as grouped.
                 X_Boleto_Agrupado_CR = 0
@@ -265,7 +266,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
 
                         If Not IsDBNull(rs.Fields("CD_NOTA_FATURAMENTO").Value) Then Cd_Nota_Faturamento = rs.Fields("CD_NOTA_FATURAMENTO").Value
                         Cd_Cliente = rs.Fields("CD_CLIENTE").Value
-                        Vl_Boleto_Agrupado = rs.Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value
+                        Vl_Boleto_Agrupado = rs.Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value.ToString
 
                         Vl_Saldo_Calculado = rs.Fields("VL_SALDO").Value
                         Cd_Lan_Carteira_CR = rs.Fields("NR_PARCELA").Value
@@ -428,6 +429,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
 
         Catch oErr As Exception
             sr.Close()
+            Fechar_Recordset(rs)
             Me.Cursor = Cursors.Default
             Trata_Erros(oErr.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
