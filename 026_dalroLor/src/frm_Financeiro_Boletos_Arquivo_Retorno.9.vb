@@ -111,7 +111,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
         Application.DoEvents()
 
         'Verificar o Tipo de Data que não deve ser considerada para Receber pelo Contas a Receber
-        Dim X_Nr_Tipo_Data_Baixa_Titulo_Arquivo_Retorno As Long = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, "NR_DATA_BAIXA_TITULO_ARQUIVO_RETORNO", "SEL_FINANCEIRO_BOLETOS_CONVENIOS", "CD_CONVENIO = " + txt_Convenio.Text, "", "")
+        Dim X_Nr_Tipo_Data_Baixa_Titulo_Arquivo_Retorno As Long = Val(Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, "NR_DATA_BAIXA_TITULO_ARQUIVO_RETORNO", "SEL_FINANCEIRO_BOLETOS_CONVENIOS", "CD_CONVENIO = " + txt_Convenio.Text, "", ""))
 
         frm_Principal.st_Status.Text = "Aguarde... Pesquisando Código Bacen do Convênio."
         Application.DoEvents()
@@ -260,7 +260,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                                 X_Cd_Nota_Faturamento = .Fields("CD_NOTA_FATURAMENTO").Value
                             End If
                             X_Cd_Cliente = .Fields("CD_CLIENTE").Value
-                            X_Vl_Parcela_Original_Titulo_Agrupado = .Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value
+                            X_Vl_Parcela_Original_Titulo_Agrupado = .Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value.ToString
                             VL_Saldo_Titulo = .Fields("VL_SALDO").Value
                             CD_Nr_Parcela = .Fields("NR_PARCELA").Value
 
@@ -269,6 +269,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                             ' A title that is not found is stored with launch code, instalment and
                             ' balance 0, and with X_LOCALIZADO '0'.
                             VL_Saldo_Titulo = ""
+                            X_Vl_Parcela_Original_Titulo_Agrupado = ""
                             X_Cd_Lancamento = 0
                             CD_Nr_Parcela = 0
                         End If
