@@ -724,6 +724,8 @@ Public Class frm_Financeiro_Boletos_Carteira
                 frm_Nome = Me.Name
                 Me.Tag = ""
                 Centra_Pesquisa(frm_PesqFinanceiro_Boletos_Carteiras, "frm_Financeiro_Boletos_Carteira", False)
+                ' A record picked in the search starts with no previous snapshot.
+                If Codigo_Pesquisado > 0 Then ReDim Vetor_Dados_Anterior(0)
                 ' Runs before Localizar so ed_NrBanco holds the selected bank's number, which
                 ' Localizar uses in its filter.
                 Call Verifica_Tipo_Boleto()
@@ -995,6 +997,7 @@ Public Class frm_Financeiro_Boletos_Carteira
                     Sql_String = String.Empty
                     If .RecordCount > 0 Then
                         Codigo_Pesquisado = .Fields("CD_CARTEIRA").Value
+                        ReDim Vetor_Dados_Anterior(0)
                         Call Localizar()
                     End If
                     .Close()
