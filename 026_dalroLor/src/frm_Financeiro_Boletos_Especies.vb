@@ -338,7 +338,7 @@ Public Class frm_Financeiro_Boletos_Especies
                     Call Loading_Inicia(False)
 
                     Call Deleta_Dados("TBL_FINANCEIRO_BOLETOS_ESPECIES",
-                                      "(CD_ESPECIE = " & txt_Codigo.Text & ")")
+                                      "(CD_ESPECIE = " & txt_Codigo.Text & ") AND (NR_BANCO = '" & Replace(ed_NrBanco.Text, "'", "''") & "')")
 
                 End If
             Else
@@ -830,6 +830,8 @@ Public Class frm_Financeiro_Boletos_Especies
                 ' Tells the search screen which form called it.
                 frm_Nome = Me.Name
                 Call Centra_Pesquisa(frm_PesqFinanceiro_Boletos_Especies, "frm_Financeiro_Boletos_Especies", False, False)
+                ' A record picked in the search starts with no previous snapshot.
+                If Codigo_Pesquisado > 0 Then ReDim Vetor_Dados_Anterior(0)
                 ' Refreshing the bank number from the combo has to come before Localizar, because
                 ' the lookup filters by ed_NrBanco.
                 Call Verifica_Tipo_Boleto()
@@ -1234,6 +1236,7 @@ Public Class frm_Financeiro_Boletos_Especies
                     ' A typed code that already exists loads that record in place of a new entry.
                     If .RecordCount > 0 Then
                         Codigo_Pesquisado = .Fields("CD_ESPECIE").Value
+                        ReDim Vetor_Dados_Anterior(0)
                         Call Localizar()
                     End If
 
