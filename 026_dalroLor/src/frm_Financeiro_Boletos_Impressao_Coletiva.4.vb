@@ -162,13 +162,14 @@ Partial Public Class frm_Financeiro_Boletos_Impressao_Coletiva
 
             Catch Ex As Exception
                 Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
+                Call Loading_Fim(False)
+                Return
             End Try
 
-            ' The selection check uses highlighted grid rows, not the X_GERAR ticks. A batch with
-            ' ticked but unhighlighted rows ends with the "Nenhum Titulo a Imprimir." message and
-            ' skips both the duplicate check and the report.
+            ' The selection check uses the X_GERAR ticks, the same test used when the slips were
+            ' queued, so every ticked batch goes on to the duplicate check and the report.
             For Nr_Linha = 0 To dgv_Titulos.RowCount - 1
-                If dgv_Titulos.Rows(Nr_Linha).Selected Then
+                If Not IsDBNull(dgv_Titulos.Rows(Nr_Linha).Cells("X_GERAR").Value) AndAlso dgv_Titulos.Rows(Nr_Linha).Cells("X_GERAR").Value = 1 Then
                     X_Selecionado = True
                 End If
             Next Nr_Linha
@@ -394,7 +395,7 @@ Partial Public Class frm_Financeiro_Boletos_Impressao_Coletiva
 
             ' A final date earlier than the start date is flagged without cancelling, so focus can
             ' still leave the field.
-            If CDate(txt_DtFinal_Emissao.Text) < CDate(txt_DtInicial_Emissao.Text) Then
+            If Trim(txt_DtInicial_Emissao.Text) <> "" AndAlso CDate(txt_DtFinal_Emissao.Text) < CDate(txt_DtInicial_Emissao.Text) Then
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_DtFinal_Emissao, "A Data Final deve ser Maior que a Data Inicial.", ErrorIconAlignment.MiddleLeft)
                 Exit Sub
             Else
