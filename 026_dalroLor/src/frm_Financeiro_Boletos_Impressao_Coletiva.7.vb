@@ -146,6 +146,7 @@ Partial Public Class frm_Financeiro_Boletos_Impressao_Coletiva
                             Abrir_RecordSet(Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, Rst_Selecao_Boletos, st_SQL_Selecao_Boletos)
                             st_SQL_Selecao_Boletos = String.Empty
 
+                            Try
                             If Rst_Selecao_Boletos.RecordCount > 0 Then
 
                                 If Rst_Selecao_Boletos.Fields("CD_CONVENIO").Value.ToString = "" Then
@@ -188,9 +189,13 @@ Partial Public Class frm_Financeiro_Boletos_Impressao_Coletiva
 
                                 Bs_Boletos.MoveNext()
 
+                                Rst_Selecao_Boletos.Close()
                                 Rst_Selecao_Boletos = Nothing
 
                             End If
+                            Finally
+                                Fechar_Recordset(Rst_Selecao_Boletos)
+                            End Try
 
                         End If
                     End If
@@ -204,10 +209,11 @@ Partial Public Class frm_Financeiro_Boletos_Impressao_Coletiva
                 End Try
 
                 Call Trata_Erros(Ex.Message & vbCrLf & "Natureza do Evento: " & Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
+                Exit Sub
             End Try
 
             For X_Indice = 0 To dgv_Titulos.RowCount - 1
-                If dgv_Titulos.Rows(X_Indice).Selected Then
+                If Not IsDBNull(dgv_Titulos.Rows(X_Indice).Cells("X_GERAR").Value) AndAlso dgv_Titulos.Rows(X_Indice).Cells("X_GERAR").Value = 1 Then
                     X_Selecionado = True
                 End If
             Next
@@ -263,8 +269,10 @@ Partial Public Class frm_Financeiro_Boletos_Impressao_Coletiva
                     .ActiveConnection = CnBanco
                     .CursorLocation = CursorLocationEnum.adUseClient
 
-                    St_SQL = "SELECT * FROM TMP_BOLETOS WHERE CD_USUARIO = " & Variaveis.Codigo_Usuario
+                    St_SQL = "SELECT * FROM TMP_BOLETOS WHERE CD_USUARIO = " & Variaveis.Codigo_Usuario & " ORDER BY CD_LANCAMENTO, NR_PARCELA"
                     Abrir_RecordSet(Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, Rst_Lista_Boleto, St_SQL)
+
+                    Try
 
                     If .RecordCount > 0 Then
                         Lista_Email = New System.Collections.Generic.List(Of Email)
@@ -339,7 +347,7 @@ Partial Public Class frm_Financeiro_Boletos_Impressao_Coletiva
                             MsgBox("ATENÇÃO..." & vbCrLf & "Campo Destinatário foi Desabilitado para Envio Multiplo de Email! ", MsgBoxStyle.Information, My.Application.Info.Title)
                         End If
 
-                        For Each X_Email_Enviar In (From E In Lista_Email Order By E.Id_Email, E.Anexos.OrderBy(Function(A) A.Nr_Parcela)).ToList()
+                        For Each X_Email_Enviar In (From E In Lista_Email Order By E.Id_Email).ToList()
                             Dim X_Email As New frm_Email
 
                             frm_Principal.st_Status.Text = "Aguarde... Abrindo Formulário de Envio de E-mail."
@@ -381,7 +389,9 @@ Partial Public Class frm_Financeiro_Boletos_Impressao_Coletiva
                         Next
                     End If
 
-                    .Close()
+                    Finally
+                        Fechar_Recordset(Rst_Lista_Boleto)
+                    End Try
                 End With
 
             Else
