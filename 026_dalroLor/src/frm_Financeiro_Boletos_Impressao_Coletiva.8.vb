@@ -38,6 +38,7 @@ Partial Public Class frm_Financeiro_Boletos_Impressao_Coletiva
                     .ActiveConnection = CnBanco : .CursorLocation = ADODB.CursorLocationEnum.adUseClient
                     SQL = "SELECT CD_GRUPO, DS_GRUPO FROM DBO.TBL_ENTIDADES_GRUPO WHERE CD_GRUPO = " & txt_Grupo.Text
                     Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rst, SQL) : SQL = ""
+                    Try
                     If .RecordCount = 0 Then
                         lbl_Grupo.Text = ""
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_Grupo, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
@@ -49,7 +50,9 @@ Partial Public Class frm_Financeiro_Boletos_Impressao_Coletiva
                         ' An empty message removes the error icon from an earlier failed lookup.
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_Grupo, "", ErrorIconAlignment.MiddleLeft)
                     End If
-                    .Close()
+                    Finally
+                        Fechar_Recordset(rst)
+                    End Try
                 End With
                 rst = Nothing
             Else
