@@ -61,10 +61,10 @@ Partial Public Class frm_Financeiro_Cheques_Emitidos
                 Case "CHAMOU_CADASTRO" 'Você Chamou o Cadastro de Cheques
 
                     If Codigo_Pesquisado > 0 Then
-                        ' Exit Sub skips the account-permission check and the printer-name
-                        ' trimming. Usa_Controle_Conta_Corrente stays 0 on this path.
+                        ' Exit Select leaves only the prefill, so the account-permission check and
+                        ' the printer-name trimming still run on this path.
                         Localizar()
-                        Exit Sub
+                        Exit Select
                     End If
                 Case "frm_Financeiro_Baixa_Titulos_Baixa"
                     ' frm_Nome is shared state, so the caller's name is kept here before the
@@ -86,15 +86,15 @@ Partial Public Class frm_Financeiro_Cheques_Emitidos
 
                     txt_OBS.Text = "Docs: "
 
-                    ' Rows with a null NR_DOCUMENTO are skipped, and " / " is added only when a
-                    ' later row follows. For example, documents 10, null and 12 give "Docs: 10 /
+                    ' Rows with a null NR_DOCUMENTO are skipped, and " / " is added only between
+                    ' two documents. For example, documents 10, null and 12 give "Docs: 10 /
                     ' 12".
                     For i_Row As Integer = 0 To frm_Financeiro_Baixa_Titulos_Baixa_Multipla.dgv_Titulos.RowCount - 1
                         If Not IsDBNull(frm_Financeiro_Baixa_Titulos_Baixa_Multipla.dgv_Titulos.Rows(i_Row).Cells("NR_DOCUMENTO").Value) Then
-                            txt_OBS.Text = txt_OBS.Text & frm_Financeiro_Baixa_Titulos_Baixa_Multipla.dgv_Titulos.Rows(i_Row).Cells("NR_DOCUMENTO").Value
-                            If i_Row < frm_Financeiro_Baixa_Titulos_Baixa_Multipla.dgv_Titulos.RowCount - 1 Then
+                            If txt_OBS.Text <> "Docs: " Then
                                 txt_OBS.Text = txt_OBS.Text + " / "
                             End If
+                            txt_OBS.Text = txt_OBS.Text & frm_Financeiro_Baixa_Titulos_Baixa_Multipla.dgv_Titulos.Rows(i_Row).Cells("NR_DOCUMENTO").Value
                         End If
                     Next
 
@@ -180,6 +180,7 @@ Partial Public Class frm_Financeiro_Cheques_Emitidos
                             .CursorLocation = 3
                             Ds_Sql = "SELECT CD_ENTIDADE, DS_ENTIDADE FROM DBO.TBL_ENTIDADES WHERE CD_ENTIDADE = " + txt_Entidade.Text + ""
                             Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, Rst_Consulta, Ds_Sql)
+                            Try
                             'Alterando  o Sql para Reutilização
                             Ds_Sql = String.Empty
                             If .RecordCount = 0 Then
@@ -195,7 +196,9 @@ Partial Public Class frm_Financeiro_Cheques_Emitidos
                                 Provider_Erro(frm_Principal.ErrorProvider, txt_Entidade, "", ErrorIconAlignment.MiddleLeft)
                                 ExibirMensagemObservacaoEntidade(txt_Entidade.Text)
                             End If
-                            .Close()
+                            Finally
+                            Fechar_Recordset(Rst_Consulta)
+                            End Try
                             Rst_Consulta = Nothing
                         End With
                     Else
@@ -259,6 +262,7 @@ Partial Public Class frm_Financeiro_Cheques_Emitidos
                             ' The branch must also belong to the current company (Codigo_Empresa).
                             Ds_Sql = "SELECT DS_FILIAL FROM DBO.TBL_EMPRESAS_FILIAIS WHERE CD_FILIAL = " + txt_Filial.Text + " And CD_EMPRESA = " & Codigo_Empresa
                             Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, Rst_Consulta, Ds_Sql)
+                            Try
                             'Alterando  o Sql para Reutilização
                             Ds_Sql = String.Empty
                             If .RecordCount = 0 Then
@@ -268,7 +272,9 @@ Partial Public Class frm_Financeiro_Cheques_Emitidos
                                 lbl_Filial.Text = .Fields("DS_FILIAL").Value
                                 Provider_Erro(frm_Principal.ErrorProvider, txt_Filial, "", ErrorIconAlignment.MiddleLeft)
                             End If
-                            .Close()
+                            Finally
+                            Fechar_Recordset(Rst_Consulta)
+                            End Try
                             Rst_Consulta = Nothing
                         End With
 
