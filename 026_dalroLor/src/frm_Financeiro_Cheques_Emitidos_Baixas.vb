@@ -99,7 +99,7 @@ Public Class frm_Financeiro_Cheques_Emitidos_Baixas
             If IsDate(txt_DtFinal.Text) = True Then
                 ' Dates go out as yyyy-MM-dd text, so the filter does not depend on the client's
                 ' regional date format.
-                Query = Query & " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
+                Query = Query & " AND (DT_EMISSAO " & If(IsDate(txt_DtInicial.Text), "BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND ", "<= ") & "CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
             'VALOR DO LANÇAMENTO
             If CDbl(txt_VlFinal.Text) > 0 Then
@@ -232,8 +232,8 @@ Public Class frm_Financeiro_Cheques_Emitidos_Baixas
     ''' <summary>
     ''' Creates one bank-account transfer per cheque that has a target account, a history code and a
     ''' settlement date, and posts each one to accounting when X_Contabilizar is set. The subquery
-    ''' takes every row of this user's temporary table, ticked or not. Only the DT_BAIXA IS NOT NULL
-    ''' condition ties the selection to the settlement just done, so this must run after the
+    ''' takes only the ticked rows of this user's temporary table. The DT_BAIXA IS NOT NULL
+    ''' condition also requires the settlement date, so this must run after the
     ''' cheques' DT_BAIXA has been written.
     ''' </summary>
     Private Sub Gera_Transferencia()
@@ -250,7 +250,7 @@ Public Class frm_Financeiro_Cheques_Emitidos_Baixas
             Query = "SELECT * FROM DBO.TBL_FINANCEIRO_CHEQUES_EMITIDOS " & _
                      "WHERE (CD_CONTA_CORRENTE_TRANSFERENCIA > 0) AND (DT_BAIXA IS NOT NULL) AND (CD_HISTORICO > 0) " & _
                      "AND (CD_LANCAMENTO IN " & _
-                        "(SELECT CD_LANCAMENTO FROM DBO.TMP_FINANCEIRO_CHEQUES_EMITIDOS_BAIXAR WHERE CD_USUARIO = " & Codigo_Usuario & "))"
+                        "(SELECT CD_LANCAMENTO FROM DBO.TMP_FINANCEIRO_CHEQUES_EMITIDOS_BAIXAR WHERE CD_USUARIO = " & Codigo_Usuario & " AND X_BAIXAR = 1))"
             Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, Rst_Dados, Query)
             Query = String.Empty
             If Rst_Dados.RecordCount > 0 Then
@@ -583,7 +583,7 @@ Public Class frm_Financeiro_Cheques_Emitidos_Baixas
                 End If
                 ' This only sets the error marker without cancelling, so focus can leave.
                 ' Carrega_Cheques refuses to run while the marker is set.
-                If CDate(txt_DtFinal.Text) < CDate(txt_DtInicial.Text) Then
+                If IsDate(txt_DtInicial.Text) AndAlso CDate(txt_DtFinal.Text) < CDate(txt_DtInicial.Text) Then
                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_DtFinal, "A Data Final deve ser Maior que a Data Inicial.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                 Else
                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_DtInicial, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
@@ -724,10 +724,10 @@ Public Class frm_Financeiro_Cheques_Emitidos_Baixas
                 ' Writes each row's tick back to the temporary table by CD_LANCAMENTO.
                 ' Convert.ToInt32 turns True into 1 and False into 0, matching the X_BAIXAR = 1
                 ' tests that follow.
-                CnBanco.Execute("UPDATE DBO.TMP_FINANCEIRO_CHEQUES_EMITIDOS_BAIXAR SET X_BAIXAR = " & Convert.ToInt32(dgv_Cheques.Rows(i).Cells("X_BAIXAR").Value) & " WHERE CD_LANCAMENTO = " & dgv_Cheques.Rows(i).Cells("CD_LANCAMENTO").Value)
+                CnBanco.Execute("UPDATE DBO.TMP_FINANCEIRO_CHEQUES_EMITIDOS_BAIXAR SET X_BAIXAR = " & Convert.ToInt32(dgv_Cheques.Rows(i).Cells("X_BAIXAR").Value) & " WHERE CD_LANCAMENTO = " & dgv_Cheques.Rows(i).Cells("CD_LANCAMENTO").Value & " AND CD_USUARIO = " & Codigo_Usuario)
             Next
             'BAIXA OS CHEQUES SELECIONADOS
-            If Busca_Count("TMP_FINANCEIRO_CHEQUES_EMITIDOS_BAIXAR", "X_BAIXAR = 1") > 0 Then
+            If Busca_Count("TMP_FINANCEIRO_CHEQUES_EMITIDOS_BAIXAR", "X_BAIXAR = 1 AND CD_USUARIO = " & Codigo_Usuario) > 0 Then
                 If MsgBox("Confirma Baixar Cheques?", vbQuestion + vbYesNo, My.Application.Info.Title) = vbYes Then
                     With Rst_Chq
                         .ActiveConnection = ConexaoBd.CnBanco
@@ -925,13 +925,13 @@ Public Class frm_Financeiro_Cheques_Emitidos_Baixas
                 ' all-branches exception.
                 If Codigo_Usuario <> 0 Then
                     If Usa_Controle_Conta_Corrente = 0 Then
-                        ' In SQL, AND binds tighter than OR. Any active account flagged
-                        ' X_EXIBIR_TODAS_FILIAIS therefore matches whatever its branch or company.
+                        ' The parentheses keep the OR on the branch alone. Any active account flagged
+                        ' X_EXIBIR_TODAS_FILIAIS therefore matches whatever its branch, within the current company.
                         Query = "SELECT DS_CONTA_CORRENTE, CD_CONTA_CTB, DS_CONTA " & _
                                 "FROM DBO.SEL_FINANCEIRO_CONTA_CORRENTE " & _
                                 "WHERE (X_ATIVO = 1) " & _
                                   "AND (CD_CONTA_CORRENTE = " & txt_Conta_Corrente.Text & ") " & _
-                                  "AND (CD_FILIAL = " & Codigo_Filial & " AND CD_EMPRESA = " & Codigo_Empresa & " OR X_EXIBIR_TODAS_FILIAIS = 1)"
+                                  "AND (CD_FILIAL = " & Codigo_Filial & " OR X_EXIBIR_TODAS_FILIAIS = 1) AND (CD_EMPRESA = " & Codigo_Empresa & ")"
                     Else
                         ' The restricted lookups return an account only when the group's or user's
                         ' access table lists it.
