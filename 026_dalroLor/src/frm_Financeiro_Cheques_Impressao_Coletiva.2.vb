@@ -112,14 +112,18 @@ Partial Public Class frm_Financeiro_Cheques_Impressao_Coletiva
             'Totaliza valores e quantidades
             If dgv_Titulos.RowCount > 0 Then
                 ' For example, cheques of 100.00 and 250.50 give 350.5, with no currency format.
-                ' When no rows load, the label keeps its previous text. If every VL_CHEQUE is
+                ' When no rows load, the label shows 0. If every VL_CHEQUE is
                 ' null, Compute returns DBNull and CDbl throws.
                 lbl_VlPesquisado.Text = CDbl(Ds_Titulos.Tables("DBO.TMP_FINANCEIRO_CHEQUES_IMPRESSAO_COLETIVA").Compute("Sum(VL_CHEQUE)", ""))
+            Else
+                lbl_VlPesquisado.Text = CDbl(0)
             End If
 
             Sql = String.Empty
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
+            Loading_Fim(False)
+            frm_Principal.st_Status.Text = "Pronto."
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
