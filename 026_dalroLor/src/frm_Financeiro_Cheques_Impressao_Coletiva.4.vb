@@ -313,7 +313,7 @@ Partial Public Class frm_Financeiro_Cheques_Impressao_Coletiva
 
                 ' Equal dates pass. A final date before the initial one only shows an icon;
                 ' e.Cancel is not set, so focus can still leave.
-                If CDate(txt_DtFinal.Text) < CDate(txt_DtInicial.Text) Then
+                If IsDate(txt_DtInicial.Text) AndAlso CDate(txt_DtFinal.Text) < CDate(txt_DtInicial.Text) Then
 
                     call Provider_Erro(frm_Principal.ErrorProvider, txt_DtFinal, "A Data Final deve ser Maior que a Data Inicial.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
 
