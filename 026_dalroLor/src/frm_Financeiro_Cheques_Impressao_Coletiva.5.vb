@@ -51,7 +51,7 @@ Partial Public Class frm_Financeiro_Cheques_Impressao_Coletiva
                 End If
                 ' An inverted range only marks the field with an error. Unlike a bad date format,
                 ' it does not set e.Cancel, so focus can still leave the box.
-                If CDate(txt_DtFinal_BomPara.Text) < CDate(txt_DtInicial_BomPara.Text) Then
+                If IsDate(txt_DtInicial_BomPara.Text) AndAlso CDate(txt_DtFinal_BomPara.Text) < CDate(txt_DtInicial_BomPara.Text) Then
                     Provider_Erro(frm_Principal.ErrorProvider, txt_DtFinal_BomPara, "A Data Final deve ser Maior que a Data Inicial.", ErrorIconAlignment.MiddleLeft)
                 Else
                     Provider_Erro(frm_Principal.ErrorProvider, txt_DtInicial_BomPara, "", ErrorIconAlignment.MiddleLeft)
@@ -129,11 +129,9 @@ Partial Public Class frm_Financeiro_Cheques_Impressao_Coletiva
                         ' branch and company only and skips the access tables.
                         If Codigo_Usuario <> 0 Then
                             If Usa_Controle_Conta_Corrente = 0 Then
-                                ' AND binds tighter than OR, so the last clause reads (branch AND
-                                ' company) OR X_EXIBIR_TODAS_FILIAIS = 1. An account flagged to
-                                ' show in all branches passes from any branch, but X_ATIVO and the
-                                ' code are still required.
-                                SQL = "SELECT DS_CONTA_CORRENTE FROM DBO.SEL_FINANCEIRO_CONTA_CORRENTE WHERE (X_ATIVO = 1) AND (CD_CONTA_CORRENTE = " & txt_Conta_Corrente.Text & ")" & " AND (CD_FILIAL = " & Codigo_Filial & " AND CD_EMPRESA = " & Codigo_Empresa & " OR X_EXIBIR_TODAS_FILIAIS = 1)"
+                                ' An account of the company flagged to show in all branches
+                                ' passes from any branch, but X_ATIVO and the code are still required.
+                                SQL = "SELECT DS_CONTA_CORRENTE FROM DBO.SEL_FINANCEIRO_CONTA_CORRENTE WHERE (X_ATIVO = 1) AND (CD_CONTA_CORRENTE = " & txt_Conta_Corrente.Text & ")" & " AND (CD_FILIAL = " & Codigo_Filial & " OR X_EXIBIR_TODAS_FILIAIS = 1) AND (CD_EMPRESA = " & Codigo_Empresa & ")"
                             Else
                                 ' With access control on, a numeric group code checks the group's
                                 ' access table. Otherwise the user's own access table is checked.
@@ -214,7 +212,7 @@ Partial Public Class frm_Financeiro_Cheques_Impressao_Coletiva
 
                 For Indice = 0 To dgv_Titulos.RowCount - 1 Step +1
                     If Not IsDBNull(dgv_Titulos.Rows(Indice).Cells("X_GERAR").Value) Then
-                        CnBanco.Execute("UPDATE DBO.TMP_FINANCEIRO_CHEQUES_IMPRESSAO_COLETIVA SET X_GERAR = " & Convert.ToInt32(dgv_Titulos.Rows(Indice).Cells("X_GERAR").Value) & " WHERE CD_LANCAMENTO = " & dgv_Titulos.Rows(Indice).Cells("CD_LANCAMENTO").Value)
+                        CnBanco.Execute("UPDATE DBO.TMP_FINANCEIRO_CHEQUES_IMPRESSAO_COLETIVA SET X_GERAR = " & Convert.ToInt32(dgv_Titulos.Rows(Indice).Cells("X_GERAR").Value) & " WHERE CD_LANCAMENTO = " & dgv_Titulos.Rows(Indice).Cells("CD_LANCAMENTO").Value & " AND CD_USUARIO = " & Codigo_Usuario)
                     End If
                 Next
 
@@ -247,7 +245,7 @@ Partial Public Class frm_Financeiro_Cheques_Impressao_Coletiva
 
             ' Whether to print is decided by a count on the table, not by the grid. With no
             ' flagged rows the report is not opened.
-            If Busca_Count("TMP_FINANCEIRO_CHEQUES_IMPRESSAO_COLETIVA", "X_GERAR = 1") <= 0 Then
+            If Busca_Count("TMP_FINANCEIRO_CHEQUES_IMPRESSAO_COLETIVA", "X_GERAR = 1 AND CD_USUARIO = " & Codigo_Usuario) <= 0 Then
                 MsgBox("Nenhum Cheque a Imprimir.", vbExclamation + MsgBoxStyle.OkOnly, My.Application.Info.Title)
                 Exit Sub
             End If
@@ -284,7 +282,7 @@ Partial Public Class frm_Financeiro_Cheques_Impressao_Coletiva
 
                 For Indice = 0 To dgv_Titulos.RowCount - 1 Step +1
                     If Not IsDBNull(dgv_Titulos.Rows(Indice).Cells("X_GERAR").Value) Then
-                        CnBanco.Execute("UPDATE DBO.TMP_FINANCEIRO_CHEQUES_IMPRESSAO_COLETIVA SET X_GERAR = " & Convert.ToInt32(dgv_Titulos.Rows(Indice).Cells("X_GERAR").Value) & " WHERE CD_LANCAMENTO = " & dgv_Titulos.Rows(Indice).Cells("CD_LANCAMENTO").Value)
+                        CnBanco.Execute("UPDATE DBO.TMP_FINANCEIRO_CHEQUES_IMPRESSAO_COLETIVA SET X_GERAR = " & Convert.ToInt32(dgv_Titulos.Rows(Indice).Cells("X_GERAR").Value) & " WHERE CD_LANCAMENTO = " & dgv_Titulos.Rows(Indice).Cells("CD_LANCAMENTO").Value & " AND CD_USUARIO = " & Codigo_Usuario)
                     End If
                 Next
 
@@ -306,7 +304,7 @@ Partial Public Class frm_Financeiro_Cheques_Impressao_Coletiva
                 lbl_NrDocumentos.Text = "0"
             End If
 
-            If Busca_Count("TMP_FINANCEIRO_CHEQUES_IMPRESSAO_COLETIVA", "X_GERAR = 1") <= 0 Then
+            If Busca_Count("TMP_FINANCEIRO_CHEQUES_IMPRESSAO_COLETIVA", "X_GERAR = 1 AND CD_USUARIO = " & Codigo_Usuario) <= 0 Then
                 MsgBox("Nenhum Cheque a Imprimir.", vbExclamation + MsgBoxStyle.OkOnly, My.Application.Info.Title)
                 Exit Sub
             End If
