@@ -207,7 +207,7 @@ Public Class frm_Financeiro_Cheques_Linhas
     ''' </summary>
     Private Sub Cancelar()
         Try
-            If IsNumeric(txt_Codigo.Text) Then
+            If IsNumeric(txt_Codigo.Text) AndAlso Verifica_Existe(txt_Codigo.Text, "TBL_FINANCEIRO_CHEQUES_LINHAS", "CD_LINHA", 0) Then
                 Codigo_Pesquisado = txt_Codigo.Text
                 Call Localizar()
             Else
@@ -286,10 +286,12 @@ Public Class frm_Financeiro_Cheques_Linhas
                     SQL = String.Empty
                 End If
 
-                ' An unknown code is inserted and stamped with its creator. A known code updates
-                ' the row the recordset currently holds, so editing depends on Localizar having
-                ' loaded that same code.
-                If Not Verifica_Existe(txt_Codigo.Text, "TBL_FINANCEIRO_CHEQUES_LINHAS", "CD_LINHA", 0) Then
+                ' A code that the recordset does not hold is inserted and stamped with its creator;
+                ' if that code was taken meanwhile, a fresh one is assigned. The row loaded by
+                ' Localizar for this same code is updated.
+                Dim Linha_Carregada As Boolean = Not (.BOF Or .EOF) AndAlso CStr(.Fields("CD_LINHA").Value) = txt_Codigo.Text
+                If Not Linha_Carregada Then
+                    If Verifica_Existe(txt_Codigo.Text, "TBL_FINANCEIRO_CHEQUES_LINHAS", "CD_LINHA", 0) Then txt_Codigo.Text = Busca_MaxItem("CD_LINHA", "TBL_FINANCEIRO_CHEQUES_LINHAS", "")
                     .AddNew()
                     .Fields("CD_USUARIO").Value = Codigo_Usuario
                 End If
@@ -325,6 +327,9 @@ Public Class frm_Financeiro_Cheques_Linhas
         Try
             ' Codigo_Pesquisado is shared by screens; 0 means no record was requested.
             If Codigo_Pesquisado = 0 Then Exit Sub
+
+            ' A different record starts without a baseline, so its first load writes no history.
+            If lbl_Cod.Text <> CStr(Codigo_Pesquisado) Then ReDim Vetor_Dados_Anterior(0)
 
             Call Type_Cast(Me)
             frm_Principal.st_Status.Text = "Aguarde... Buscando Registro."
@@ -439,6 +444,11 @@ Public Class frm_Financeiro_Cheques_Linhas
                             Exit Sub
                         Case vbYes
                             Call Gravar(0)
+                            ' A save that did not complete keeps the form open with its input.
+                            If btn_Salvar.Enabled And Not btn_Editar.Enabled Then
+                                e.Cancel = True
+                                Exit Sub
+                            End If
                         Case vbNo
                             frm_Principal.ErrorProvider.Clear()
                             ' When the main window is closing, the form is disposed directly after
