@@ -360,7 +360,7 @@ Partial Public Class frm_Financeiro_Cheques_Recebidos
                     ' Returning to view mode also refreshes the history snapshots.
                     Call Controla_Botoes(4)
                     MsgBox("O Cheque Está Vinculado à Uma Baixa de Título, Impossível Alterar Segundo as Configurações.", MsgBoxStyle.Information, My.Application.Info.Title)
-                    btn_Salvar.Enabled = True
+                    btn_Salvar.Enabled = False
                 End If
 
             End If
