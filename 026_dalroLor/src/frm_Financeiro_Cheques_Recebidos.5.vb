@@ -175,12 +175,12 @@ Partial Public Class frm_Financeiro_Cheques_Recebidos
                     ' example, rows 101, 102 and 103 give "Docs: 101 / 102 / 103".
                     For i = 0 To frm_Financeiro_Baixa_Titulos_Baixa_Multipla.dgv_Titulos.RowCount - 1
                         If Not IsDBNull(frm_Financeiro_Baixa_Titulos_Baixa_Multipla.dgv_Titulos.Rows(i).Cells("NR_DOCUMENTO").Value) Then
-                            txt_OBS.Text = txt_OBS.Text & frm_Financeiro_Baixa_Titulos_Baixa_Multipla.dgv_Titulos.Rows(i).Cells("NR_DOCUMENTO").Value
-                            ' The separator is decided by row position, not by whether a later row
-                            ' has a value.
-                            If i < frm_Financeiro_Baixa_Titulos_Baixa_Multipla.dgv_Titulos.RowCount - 1 Then
+                            ' The separator goes before every document number except the first one
+                            ' written.
+                            If txt_OBS.Text <> "Docs: " Then
                                 txt_OBS.Text = txt_OBS.Text & " / "
                             End If
+                            txt_OBS.Text = txt_OBS.Text & frm_Financeiro_Baixa_Titulos_Baixa_Multipla.dgv_Titulos.Rows(i).Cells("NR_DOCUMENTO").Value
                         End If
                     Next
             End Select
