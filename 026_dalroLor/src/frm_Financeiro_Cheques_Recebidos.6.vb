@@ -356,6 +356,11 @@ Partial Public Class frm_Financeiro_Cheques_Recebidos
                 Exit Sub
             End If
 
+            'Campo Já Preenchido com o Código Interno e Não Alterado pelo Usuário
+            If txt_Bacen.Modified = False AndAlso lbl_Bacen.Text <> "" Then
+                Exit Sub
+            End If
+
             'Se o Contéudo do Campo for Numérico, Procura o Nome do Banco
             If IsNumeric(txt_Bacen.Text) = True Then
 
@@ -439,6 +444,11 @@ Partial Public Class frm_Financeiro_Cheques_Recebidos
     Private Sub txt_NFVenda_Validating(sender As Object, e As CancelEventArgs) Handles txt_NFVenda.Validating
         Try
             If txt_NFVenda.Text = txt_DescCampo Then
+                Exit Sub
+            End If
+
+            'Campo Já Preenchido com o Código Interno e Não Alterado pelo Usuário
+            If txt_NFVenda.Modified = False AndAlso lbl_NFVenda.Text <> "" Then
                 Exit Sub
             End If
 
