@@ -61,11 +61,11 @@ Partial Public Class frm_Financeiro_Cheques_Recebidos_Baixas
                                       " AND (VL_CHEQUE > 0)" & _
                                       " AND (X_BAIXADO = 0)"
 
-            ' Only the end date is tested, but the start date is converted as well, so both boxes
-            ' must hold dates when the end date is filled. The fixed yyyy-MM-dd text keeps the
-            ' comparison independent of the client's date format.
-            If IsDate(txt_DtFinal.Text) Then SQL_WHERE = SQL_WHERE & " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
-            If IsDate(txt_DtFinal_BomPara.Text) Then SQL_WHERE = SQL_WHERE & " AND (DT_BOMPARA BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial_BomPara.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal_BomPara.Text), "yyyy-MM-dd") & "', 102))"
+            ' Only the end date is tested. Without a start date the end date alone bounds the
+            ' range. The fixed yyyy-MM-dd text keeps the comparison independent of the client's
+            ' date format.
+            If IsDate(txt_DtFinal.Text) Then SQL_WHERE = SQL_WHERE & " AND (DT_EMISSAO " & If(IsDate(txt_DtInicial.Text), "BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND ", "<= ") & "CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
+            If IsDate(txt_DtFinal_BomPara.Text) Then SQL_WHERE = SQL_WHERE & " AND (DT_BOMPARA " & If(IsDate(txt_DtInicial_BomPara.Text), "BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial_BomPara.Text), "yyyy-MM-dd") & "', 102) AND ", "<= ") & "CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal_BomPara.Text), "yyyy-MM-dd") & "', 102))"
 
             ' Converting a Double to text uses the current culture, so a comma-decimal culture
             ' gives "1234,5". The comma is swapped to get "1234.5" for the SQL literal. A final
@@ -73,18 +73,26 @@ Partial Public Class frm_Financeiro_Cheques_Recebidos_Baixas
             If CDbl(txt_VlFinal.Text) > 0 Then SQL_WHERE = SQL_WHERE & " AND (VL_CHEQUE BETWEEN " & Replace(CDbl(txt_VlInicial.Text), ",", ".") & " AND " & Replace(CDbl(txt_VlFinal.Text), ",", ".") & ")"
 
             If Not Trim(txt_NrDocumento_Final.Text) = "" Then
-                SQL_WHERE = SQL_WHERE & " AND (NR_DOCUMENTO BETWEEN " & Filtra_Numeros(txt_NrDocumento_Inicial.Text, False) & " AND " & Filtra_Numeros(txt_NrDocumento_Final.Text, False) & ")"
+                Dim Nr_Inicial As String = Filtra_Numeros(txt_NrDocumento_Inicial.Text, False)
+                Dim Nr_Final As String = Filtra_Numeros(txt_NrDocumento_Final.Text, False)
+                If Nr_Inicial = "" Then
+                    If Nr_Final <> "" Then SQL_WHERE = SQL_WHERE & " AND (NR_DOCUMENTO <= " & Nr_Final & ")"
+                ElseIf Nr_Final <> "" Then
+                    SQL_WHERE = SQL_WHERE & " AND (NR_DOCUMENTO BETWEEN " & Nr_Inicial & " AND " & Nr_Final & ")"
+                End If
             End If
 
             If Not Trim(txt_Filial.Text) = "" Then
                 ' Each ';' becomes an OR, so "1;5;9" yields "(CD_FILIAL = 1 OR CD_FILIAL = 5 OR
                 ' CD_FILIAL = 9)". The outer parentheses keep the ORs inside the surrounding AND
                 ' chain.
-                SQL_WHERE = SQL_WHERE & " AND (CD_FILIAL = " & Replace(Filtra_Numeros(txt_Filial.Text, True), ";", " OR CD_FILIAL = ") & ")"
+                Dim Filiais() As String = Filtra_Numeros(txt_Filial.Text, True).Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
+                If Filiais.Length > 0 Then SQL_WHERE = SQL_WHERE & " AND (CD_FILIAL = " & String.Join(" OR CD_FILIAL = ", Filiais) & ")"
             End If
 
             If Not Trim(txt_Entidade.Text) = "" Then
-                SQL_WHERE = SQL_WHERE & " AND (CD_CLIENTE = " & Replace(Filtra_Numeros(txt_Entidade.Text, True), ";", " OR CD_CLIENTE = ") & ")"
+                Dim Clientes() As String = Filtra_Numeros(txt_Entidade.Text, True).Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
+                If Clientes.Length > 0 Then SQL_WHERE = SQL_WHERE & " AND (CD_CLIENTE = " & String.Join(" OR CD_CLIENTE = ", Clientes) & ")"
             End If
 
             ' This filter is added under the same test that picks the movement view below, so the
