@@ -297,7 +297,7 @@ Partial Public Class frm_Financeiro_Cheques_Recebidos_Baixas
                 End If
                 ' Equal dates pass; only a final date strictly earlier than the initial date is
                 ' flagged. e.Cancel is not set, so focus can still leave with the icon showing.
-                If CDate(txt_DtFinal.Text) < CDate(txt_DtInicial.Text) Then
+                If IsDate(txt_DtInicial.Text) AndAlso CDate(txt_DtFinal.Text) < CDate(txt_DtInicial.Text) Then
                     Provider_Erro(frm_Principal.ErrorProvider, txt_DtFinal, "A Data Final deve ser Maior que a Data Inicial.", ErrorIconAlignment.MiddleLeft)
                 Else
                     Provider_Erro(frm_Principal.ErrorProvider, txt_DtInicial, "", ErrorIconAlignment.MiddleLeft)
@@ -366,7 +366,7 @@ Partial Public Class frm_Financeiro_Cheques_Recebidos_Baixas
 
                 ' As with the issue dates, equal due dates pass, and a reversed pair only shows an
                 ' icon.
-                If CDate(txt_DtFinal_BomPara.Text) < CDate(txt_DtInicial_BomPara.Text) Then
+                If IsDate(txt_DtInicial_BomPara.Text) AndAlso CDate(txt_DtFinal_BomPara.Text) < CDate(txt_DtInicial_BomPara.Text) Then
                     Provider_Erro(frm_Principal.ErrorProvider, txt_DtFinal_BomPara, "A Data Final deve ser Maior que a Data Inicial.", ErrorIconAlignment.MiddleLeft)
                 Else
                     Provider_Erro(frm_Principal.ErrorProvider, txt_DtInicial_BomPara, "", ErrorIconAlignment.MiddleLeft)
