@@ -106,7 +106,8 @@ Partial Public Class frm_Financeiro_Cheques_Recebidos_Baixas
             For Contador = 0 To Me.dgv_Cheques.RowCount - 1
                 ConexaoBd.CnBanco.Execute("UPDATE DBO.TMP_FINANCEIRO_CHEQUES_RECEBIDOS_BAIXAR " _
                                         + "SET X_BAIXAR = " & Convert.ToInt32(Me.dgv_Cheques.Rows(Contador).Cells("X_BAIXAR").Value) _
-                                        & " WHERE CD_LANCAMENTO = " & Me.dgv_Cheques.Rows(Contador).Cells("CD_LANCAMENTO").Value)
+                                        & " WHERE CD_LANCAMENTO = " & Me.dgv_Cheques.Rows(Contador).Cells("CD_LANCAMENTO").Value _
+                                        & " AND CD_USUARIO = " & CStr(Variaveis.Codigo_Usuario))
             Next
 
             If Busca_Count("TMP_FINANCEIRO_CHEQUES_RECEBIDOS_BAIXAR", "X_BAIXAR = 1") > 0 Then
@@ -234,6 +235,10 @@ Partial Public Class frm_Financeiro_Cheques_Recebidos_Baixas
                                 'para o inicio do loop de movimentação.
                                 .MoveNext()
                             Loop
+
+                            If ADODB_CHQ_BAIXADOS_MOV.State = 1 Then
+                                ADODB_CHQ_BAIXADOS_MOV.Close()
+                            End If
 
                             Gera_Transferencia()
 
