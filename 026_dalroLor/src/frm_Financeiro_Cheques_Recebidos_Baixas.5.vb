@@ -92,14 +92,13 @@ Partial Public Class frm_Financeiro_Cheques_Recebidos_Baixas
                     ' active and visible to this branch.
                     If Usa_Controle_Conta_Corrente = 0 Then
 
-                        ' In SQL, AND binds tighter than OR, so this reads as (own branch and own
-                        ' company) or shown to all branches. An account flagged for all branches
-                        ' passes even when it belongs to another company. The permission queries
-                        ' below always require the current company.
+                        ' The account must belong to this branch or be shown to all branches, and
+                        ' it must always belong to the current company, as the permission queries
+                        ' below also require.
                         Ds_Sql = "SELECT DS_CONTA_CORRENTE, CD_CONTA_CTB, DS_CONTA FROM DBO.SEL_FINANCEIRO_CONTA_CORRENTE " & _
                                  "WHERE (X_ATIVO = 1) AND " & _
                                  "(CD_CONTA_CORRENTE = " & txt_Conta_Corrente.Text & ") AND " & _
-                                 "(CD_FILIAL = " & Codigo_Filial & " AND CD_EMPRESA = " & Codigo_Empresa & " OR X_EXIBIR_TODAS_FILIAIS = 1)"
+                                 "(CD_FILIAL = " & Codigo_Filial & " OR X_EXIBIR_TODAS_FILIAIS = 1) AND (CD_EMPRESA = " & Codigo_Empresa & ")"
 
                     Else
 
@@ -339,7 +338,7 @@ Partial Public Class frm_Financeiro_Cheques_Recebidos_Baixas
                         Ds_Sql = "SELECT DS_CONTA_CORRENTE, CD_CONTA_CTB, DS_CONTA FROM DBO.SEL_FINANCEIRO_CONTA_CORRENTE " & _
                                  "WHERE (X_ATIVO = 1) AND " & _
                                  "(CD_CONTA_CORRENTE = " & txt_Conta_Corrente_Entrada.Text & ") AND " & _
-                                 "(CD_FILIAL = " & Codigo_Filial & " AND CD_EMPRESA = " & Codigo_Empresa & " OR X_EXIBIR_TODAS_FILIAIS = 1)"
+                                 "(CD_FILIAL = " & Codigo_Filial & " OR X_EXIBIR_TODAS_FILIAIS = 1) AND (CD_EMPRESA = " & Codigo_Empresa & ")"
 
                     Else
 
