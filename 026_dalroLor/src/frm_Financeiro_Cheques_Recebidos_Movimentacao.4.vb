@@ -241,17 +241,17 @@ Partial Public Class frm_Financeiro_Cheques_Recebidos_Movimentacao
                 ' A user code of 0 skips the per-user rules. It accepts any active account of the
                 ' current branch and company, and X_EXIBIR_TODAS_FILIAIS is not considered.
                 If Variaveis.Codigo_Usuario <> 0 Then
-                    ' With no access rows, every active account may be used. AND binds before OR,
-                    ' so the filter is (branch AND company) OR X_EXIBIR_TODAS_FILIAIS = 1. A
-                    ' flagged account passes even for another company.
+                    ' With no access rows, every active account may be used. The filter is
+                    ' (branch OR X_EXIBIR_TODAS_FILIAIS = 1) AND company, so a flagged account
+                    ' passes only for the current company.
                     If Usa_Controle_Conta_Corrente = 0 Then
                         'Totas as contas
                         Str_Sql = "SELECT DS_CONTA_CORRENTE" & _
                                     " FROM DBO.SEL_FINANCEIRO_CONTA_CORRENTE" & _
                                     " WHERE (X_ATIVO = 1)" & _
                                     " AND (CD_CONTA_CORRENTE = " & txt_Conta_Corrente.Text & ")" & _
-                                    " AND (CD_FILIAL = " & Variaveis.Codigo_Filial & " AND CD_EMPRESA = " & Variaveis.Codigo_Empresa & _
-                                    " OR X_EXIBIR_TODAS_FILIAIS = 1)"
+                                    " AND (CD_FILIAL = " & Variaveis.Codigo_Filial & " OR X_EXIBIR_TODAS_FILIAIS = 1)" & _
+                                    " AND (CD_EMPRESA = " & Variaveis.Codigo_Empresa & ")"
                     ElseIf IsNumeric(Cod_Grupo_Usuario) Then
                         'Somente por Grupo
                         Str_Sql = "SELECT dbo.TBL_USUARIOS_GRUPO_ACESSOS_CONTA_CORRENTE.CD_CONTA_CORRENTE, dbo.TBL_FINANCEIRO_CONTA_CORRENTE.DS_CONTA_CORRENTE" & _
@@ -368,14 +368,14 @@ Partial Public Class frm_Financeiro_Cheques_Recebidos_Movimentacao
 
                 If Variaveis.Codigo_Usuario <> 0 Then
                     If Usa_Controle_Conta_Corrente = 0 Then
-                        ' Same rule as the entry field: (branch AND company) OR
-                        ' X_EXIBIR_TODAS_FILIAIS = 1.
+                        ' Same rule as the entry field: (branch OR
+                        ' X_EXIBIR_TODAS_FILIAIS = 1) AND company.
                         Str_Sql = "SELECT DS_CONTA_CORRENTE, CD_CONTA_CTB, DS_CONTA" & _
                                     " FROM DBO.SEL_FINANCEIRO_CONTA_CORRENTE" & _
                                     " WHERE (X_ATIVO = 1)" & _
                                     " AND (CD_CONTA_CORRENTE = " & txt_Conta_Corrente_Saida.Text & ")" & _
-                                    " AND (CD_FILIAL = " & Variaveis.Codigo_Filial & " AND CD_EMPRESA = " & Variaveis.Codigo_Empresa & _
-                                    " OR X_EXIBIR_TODAS_FILIAIS = 1)"
+                                    " AND (CD_FILIAL = " & Variaveis.Codigo_Filial & " OR X_EXIBIR_TODAS_FILIAIS = 1)" & _
+                                    " AND (CD_EMPRESA = " & Variaveis.Codigo_Empresa & ")"
                     ElseIf IsNumeric(Cod_Grupo_Usuario) Then
                         'Somente por Grupo
                         Str_Sql = "SELECT dbo.TBL_USUARIOS_GRUPO_ACESSOS_CONTA_CORRENTE.CD_CONTA_CORRENTE, dbo.SEL_FINANCEIRO_CONTA_CORRENTE.DS_CONTA_CORRENTE, dbo.SEL_FINANCEIRO_CONTA_CORRENTE.CD_CONTA_CTB, dbo.SEL_FINANCEIRO_CONTA_CORRENTE.DS_CONTA" & _
