@@ -272,7 +272,7 @@ Partial Class frm_Financeiro_Cheques_Recebidos_Movimentacao
         Me.Label8.Name = "Label8"
         Me.Label8.Size = New System.Drawing.Size(83, 13)
         Me.Label8.TabIndex = 70
-        Me.Label8.Text = "Data Emissão"
+        Me.Label8.Text = "Nr. Documento"
         '
         'ed_Usuario
         '
