@@ -29,11 +29,13 @@ Partial Public Class frm_Financeiro_Conciliacao
 
             Application.DoEvents()
 
-            ' Only checked rows are written. Calcula_Totais counts X_CONCILIAR = 1 in the temp
-            ' table, so this has to run before the totals.
+            ' Every row's mark is written, unchecked rows as 0. Calcula_Totais counts X_CONCILIAR = 1
+            ' in the temp table, so this has to run before the totals.
             For i As Integer = 0 To dgv_Lancamentos.RowCount - 1 Step 1
                 If dgv_Lancamentos.Rows(i).Cells("X_CONCILIAR").Value = True Then
                     Executa_Comando("UPDATE DBO.TMP_FINANCEIRO_CONCILIACAO SET X_CONCILIAR = ? WHERE CD_LANCAMENTO = ? AND NR_PARCELA = ? AND DS_ORIGEM = ? AND CD_ITEM = ?", Convert.ToInt32(dgv_Lancamentos.Rows(i).Cells("X_CONCILIAR").Value), dgv_Lancamentos.Rows(i).Cells("CD_LANCAMENTO").Value, dgv_Lancamentos.Rows(i).Cells("NR_PARCELA").Value, dgv_Lancamentos.Rows(i).Cells("DS_ORIGEM").Value, dgv_Lancamentos.Rows(i).Cells("CD_ITEM").Value)
+                Else
+                    Executa_Comando("UPDATE DBO.TMP_FINANCEIRO_CONCILIACAO SET X_CONCILIAR = 0 WHERE CD_LANCAMENTO = ? AND NR_PARCELA = ? AND DS_ORIGEM = ? AND CD_ITEM = ?", dgv_Lancamentos.Rows(i).Cells("CD_LANCAMENTO").Value, dgv_Lancamentos.Rows(i).Cells("NR_PARCELA").Value, dgv_Lancamentos.Rows(i).Cells("DS_ORIGEM").Value, dgv_Lancamentos.Rows(i).Cells("CD_ITEM").Value)
                 End If
             Next
 
