@@ -192,6 +192,7 @@ Partial Public Class frm_Financeiro_Conciliacao
                 Application.DoEvents()
 
                 Dim Tb_Empresa As New ADODB.Recordset
+                Try
                 With Tb_Empresa
                     .ActiveConnection = CnBanco
                     .CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -213,9 +214,10 @@ Partial Public Class frm_Financeiro_Conciliacao
                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_Empresa, "", ErrorIconAlignment.MiddleLeft)
                 End If
 
-                ' Closed on both the found and the not-found paths. An exception before this line
-                ' skips the close.
-                Tb_Empresa.Close()
+                ' Closed on the found and the not-found paths, and also when an exception is raised.
+                Finally
+                    Call Fechar_Recordset(Tb_Empresa)
+                End Try
                 Tb_Empresa = Nothing
             Else
                 lbl_Empresa.Text = ""
@@ -281,15 +283,16 @@ Partial Public Class frm_Financeiro_Conciliacao
                 Application.DoEvents()
 
                 Dim Tb_Filial As New ADODB.Recordset
+                Try
                 With Tb_Filial
                     .ActiveConnection = CnBanco
                     .CursorLocation = ADODB.CursorLocationEnum.adUseClient
                 End With
 
                 Dim SQL As String
-                ' The branch is looked up under the global Codigo_Empresa, not the code typed in
-                ' txt_Empresa. A branch is accepted only if it exists for that company.
-                SQL = "SELECT DS_FILIAL FROM DBO.TBL_EMPRESAS_FILIAIS WHERE CD_FILIAL = " & txt_Filial.Text & " AND CD_EMPRESA = " & Codigo_Empresa
+                ' The branch is looked up under the code typed in txt_Empresa, or the global
+                ' Codigo_Empresa when none is typed. A branch is accepted only if it exists for that company.
+                SQL = "SELECT DS_FILIAL FROM DBO.TBL_EMPRESAS_FILIAIS WHERE CD_FILIAL = " & txt_Filial.Text & " AND CD_EMPRESA = " & IIf(IsNumeric(txt_Empresa.Text), txt_Empresa.Text, Codigo_Empresa)
 
                 Call Abrir_RecordSet(MethodBase.GetCurrentMethod().Name, Me.Name, 0, Tb_Filial, SQL)
                 SQL = ""
@@ -304,7 +307,9 @@ Partial Public Class frm_Financeiro_Conciliacao
                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_Filial, "", ErrorIconAlignment.MiddleLeft)
                 End If
 
-                Tb_Filial.Close()
+                Finally
+                    Call Fechar_Recordset(Tb_Filial)
+                End Try
                 Tb_Filial = Nothing
             Else
                 lbl_Filial.Text = ""
@@ -368,6 +373,7 @@ Partial Public Class frm_Financeiro_Conciliacao
                 Application.DoEvents()
 
                 Dim Tb_Entidade As New ADODB.Recordset
+                Try
                 With Tb_Entidade
                     .ActiveConnection = CnBanco
                     .CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -389,7 +395,9 @@ Partial Public Class frm_Financeiro_Conciliacao
                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_Entidade, "", ErrorIconAlignment.MiddleLeft)
                 End If
 
-                Tb_Entidade.Close()
+                Finally
+                    Call Fechar_Recordset(Tb_Entidade)
+                End Try
                 Tb_Entidade = Nothing
             Else
                 lbl_Entidade.Text = ""
