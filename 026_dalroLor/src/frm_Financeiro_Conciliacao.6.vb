@@ -23,6 +23,7 @@ Partial Public Class frm_Financeiro_Conciliacao
                     Dim RcConta_Corrente As New Recordset
                     Dim Sql_Programa As String
                     With RcConta_Corrente
+                        Try
                         .ActiveConnection = CnBanco
                         .CursorLocation = CursorLocationEnum.adUseClient
 
@@ -32,10 +33,9 @@ Partial Public Class frm_Financeiro_Conciliacao
                         ' user's group, or to the user when the group code is not numeric.
                         If Variaveis.Codigo_Usuario <> 0 Then
                             If Usa_Controle_Conta_Corrente = 0 Then
-                                ' AND binds tighter than OR here, so an account flagged
-                                ' X_EXIBIR_TODAS_FILIAIS = 1 matches whatever its branch and
-                                ' company.
-                                Sql_Programa = "SELECT DS_CONTA_CORRENTE, CD_CONTA_CTB, DS_CONTA FROM DBO.SEL_FINANCEIRO_CONTA_CORRENTE WHERE (X_ATIVO = 1) AND (CD_CONTA_CORRENTE = " & txt_Conta_Corrente.Text & ") AND (CD_FILIAL = " & Codigo_Filial & " AND CD_EMPRESA = " & Codigo_Empresa & " OR X_EXIBIR_TODAS_FILIAIS = 1)"
+                                ' An account flagged X_EXIBIR_TODAS_FILIAIS = 1 matches whatever
+                                ' its branch, but must still belong to the current company.
+                                Sql_Programa = "SELECT DS_CONTA_CORRENTE, CD_CONTA_CTB, DS_CONTA FROM DBO.SEL_FINANCEIRO_CONTA_CORRENTE WHERE (X_ATIVO = 1) AND (CD_CONTA_CORRENTE = " & txt_Conta_Corrente.Text & ") AND (CD_FILIAL = " & Codigo_Filial & " OR X_EXIBIR_TODAS_FILIAIS = 1) AND (CD_EMPRESA = " & Codigo_Empresa & ")"
 
                             Else
                                 ' Cod_Grupo_Usuario is spliced into the SQL, so only a numeric
@@ -65,7 +65,9 @@ Partial Public Class frm_Financeiro_Conciliacao
                         End If
 
                         ' The recordset is closed on both the found and not-found paths.
-                        .Close()
+                        Finally
+                            Call Fechar_Recordset(RcConta_Corrente)
+                        End Try
                     End With
                     RcConta_Corrente = Nothing
                 ElseIf txt_Conta_Corrente.Text <> "" Then
@@ -172,6 +174,7 @@ Partial Public Class frm_Financeiro_Conciliacao
                     Dim RcPesq As New Recordset
                     Dim Sql_Programa As String
                     With RcPesq
+                        Try
                         .ActiveConnection = CnBanco
                         .CursorLocation = CursorLocationEnum.adUseClient
 
@@ -189,7 +192,9 @@ Partial Public Class frm_Financeiro_Conciliacao
                             Provider_Erro(frm_Principal.ErrorProvider, txt_Grupo, "", ErrorIconAlignment.MiddleLeft)
                         End If
 
-                        .Close()
+                        Finally
+                            Call Fechar_Recordset(RcPesq)
+                        End Try
                     End With
                     RcPesq = Nothing
                 Else
