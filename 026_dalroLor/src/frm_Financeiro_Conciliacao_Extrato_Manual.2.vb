@@ -101,8 +101,8 @@ Partial Public Class frm_Financeiro_Conciliacao_Extrato_Manual
             End Select
 
             ' Both ends of the period are sent as yyyy-MM-dd and read with style 102, and BETWEEN
-            ' includes both ends. Only the start date decides whether the period filter is added.
-            If IsDate(txt_DtInicial.Text) Then
+            ' includes both ends. The period filter is added only when both dates are valid.
+            If IsDate(txt_DtInicial.Text) AndAlso IsDate(txt_DtFinal.Text) Then
                 Filtro_CP = Filtro_CP & " AND (dbo.SEL_FINANCEIRO_CONCILIACAO_CP.Dt_Lancamento BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
                 Filtro_CR = Filtro_CR & " AND (dbo.SEL_FINANCEIRO_CONCILIACAO_CR.Dt_Lancamento BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
                 Filtro_CDS = Filtro_CDS & " AND (dbo.SEL_FINANCEIRO_CONCILIACAO_CDS.Dt_Lancamento BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
