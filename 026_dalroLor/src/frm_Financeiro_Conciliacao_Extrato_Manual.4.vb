@@ -28,14 +28,21 @@ Partial Public Class frm_Financeiro_Conciliacao_Extrato_Manual
             frm_Principal.st_Status.Text = "Aguarde... Atualizando Status de Conciliação."
             Application.DoEvents()
             For J As Integer = 0 To dgv_Lancamentos.RowCount - 1
-                ' Only checked rows are written, so a row unchecked in the grid keeps whatever
-                ' X_CONCILIAR value its temp row already had. Convert.ToInt32(True) writes 1.
+                ' Checked rows write 1 through Convert.ToInt32(True), and unchecked rows write 0,
+                ' so the temp flag follows the checkbox both ways.
                 If dgv_Lancamentos.Rows(J).Cells("X_CONCILIAR").Value = True Then
                     ' DS_ORIGEM is the only quoted key and has its apostrophes doubled.
                     ' CD_LANCAMENTO, NR_PARCELA and CD_ITEM go into the SQL unquoted, so they must
                     ' hold numeric values.
                     ConexaoBd.CnBanco.Execute("UPDATE DBO.TMP_FINANCEIRO_CONCILIACAO " & _
                                               "SET X_CONCILIAR = " & Convert.ToInt32(dgv_Lancamentos.Rows(J).Cells("X_CONCILIAR").Value) & _
+                                              " WHERE CD_LANCAMENTO = " & dgv_Lancamentos.Rows(J).Cells("CD_LANCAMENTO").Value & _
+                                              " AND NR_PARCELA = " & dgv_Lancamentos.Rows(J).Cells("NR_PARCELA").Value & _
+                                              " AND DS_ORIGEM = '" & Convert.ToString(dgv_Lancamentos.Rows(J).Cells("DS_ORIGEM").Value).Replace("'", "''") & _
+                                              "' AND CD_ITEM = " & dgv_Lancamentos.Rows(J).Cells("CD_ITEM").Value)
+                Else
+                    ConexaoBd.CnBanco.Execute("UPDATE DBO.TMP_FINANCEIRO_CONCILIACAO " & _
+                                              "SET X_CONCILIAR = 0" & _
                                               " WHERE CD_LANCAMENTO = " & dgv_Lancamentos.Rows(J).Cells("CD_LANCAMENTO").Value & _
                                               " AND NR_PARCELA = " & dgv_Lancamentos.Rows(J).Cells("NR_PARCELA").Value & _
                                               " AND DS_ORIGEM = '" & Convert.ToString(dgv_Lancamentos.Rows(J).Cells("DS_ORIGEM").Value).Replace("'", "''") & _
