@@ -32,6 +32,7 @@ Partial Public Class frm_Financeiro_Conciliacao_Extrato_Manual
                 ' passed IsNumeric reaches this line.
                 Dim WHERE As String = "SELECT CD_EMPRESA, DS_EMPRESA FROM DBO.TBL_EMPRESAS WHERE CD_EMPRESA = " & txt_Empresa.Text
                 Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst_NewRecord, WHERE)
+                Try
                 WHERE = String.Empty
                 'Se não existe o codigo de pesquisa, retorna e mensagem 
                 If (Rst_NewRecord_OPEN.RecordCount = 0) Then
@@ -43,7 +44,9 @@ Partial Public Class frm_Financeiro_Conciliacao_Extrato_Manual
                     lbl_Empresa.Text = Rst_NewRecord_OPEN.Fields("DS_EMPRESA").Value
                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_Empresa, "", ErrorIconAlignment.MiddleLeft)
                 End If
-                Rst_NewRecord_OPEN.Close()
+                Finally
+                    Call Fechar_Recordset(Rst_NewRecord_OPEN)
+                End Try
                 Rst_NewRecord = Nothing : Rst_NewRecord_OPEN = Nothing
             Else
                 'Não é numerico.
@@ -105,10 +108,11 @@ Partial Public Class frm_Financeiro_Conciliacao_Extrato_Manual
                     .ActiveConnection = CnBanco
                     .CursorLocation = ADODB.CursorLocationEnum.adUseClient
                 End With
-                ' The branch is looked up only within Codigo_Empresa, so a branch code that exists
-                ' under another company is reported as not found.
-                Dim WHERE As String = "SELECT DS_FILIAL FROM DBO.TBL_EMPRESAS_FILIAIS WHERE CD_FILIAL = " & txt_Filial.Text & " AND CD_EMPRESA = " & Codigo_Empresa
+                ' The branch is looked up under the code typed in txt_Empresa, or Codigo_Empresa when
+                ' none is typed, so a branch of the company being filtered is found.
+                Dim WHERE As String = "SELECT DS_FILIAL FROM DBO.TBL_EMPRESAS_FILIAIS WHERE CD_FILIAL = " & txt_Filial.Text & " AND CD_EMPRESA = " & IIf(IsNumeric(txt_Empresa.Text), txt_Empresa.Text, Codigo_Empresa)
                 Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst_NewRecord, WHERE)
+                Try
                 WHERE = String.Empty
                 'Se não existe o codigo de pesquisa, retorna e mensagem 
                 If (Rst_NewRecord_OPEN.RecordCount = 0) Then
@@ -118,7 +122,9 @@ Partial Public Class frm_Financeiro_Conciliacao_Extrato_Manual
                     lbl_Filial.Text = Rst_NewRecord_OPEN.Fields("DS_FILIAL").Value
                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_Filial, "", ErrorIconAlignment.MiddleLeft)
                 End If
-                Rst_NewRecord_OPEN.Close()
+                Finally
+                    Call Fechar_Recordset(Rst_NewRecord_OPEN)
+                End Try
                 Rst_NewRecord = Nothing : Rst_NewRecord_OPEN = Nothing
             Else
                 'Não é numerico.
@@ -179,6 +185,7 @@ Partial Public Class frm_Financeiro_Conciliacao_Extrato_Manual
                 End With
                 Dim WHERE As String = "SELECT CD_ENTIDADE, DS_ENTIDADE FROM DBO.TBL_ENTIDADES WHERE CD_ENTIDADE = " & txt_Entidade.Text
                 Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst_NewRecord, WHERE)
+                Try
                 WHERE = String.Empty
                 'Se não existe o codigo de pesquisa, retorna e mensagem 
                 If (Rst_NewRecord_OPEN.RecordCount = 0) Then
@@ -188,7 +195,9 @@ Partial Public Class frm_Financeiro_Conciliacao_Extrato_Manual
                     lbl_Entidade.Text = Rst_NewRecord_OPEN.Fields("DS_ENTIDADE").Value
                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_Entidade, "", ErrorIconAlignment.MiddleLeft)
                 End If
-                Rst_NewRecord_OPEN.Close()
+                Finally
+                    Call Fechar_Recordset(Rst_NewRecord_OPEN)
+                End Try
                 Rst_NewRecord = Nothing : Rst_NewRecord_OPEN = Nothing
             ElseIf txt_Entidade.Text <> "" Then
                 frm_Nome = Me.Name
@@ -268,7 +277,7 @@ Partial Public Class frm_Financeiro_Conciliacao_Extrato_Manual
                 If Not Format_Data(txt_DtFinal, txt_DtFinal.Text) Then
                     e.Cancel = True
                     Exit Sub
-                ElseIf CDate(txt_DtFinal.Text) < CDate(txt_DtInicial.Text) Then
+                ElseIf IsDate(txt_DtInicial.Text) AndAlso CDate(txt_DtFinal.Text) < CDate(txt_DtInicial.Text) Then
                     ' Only an end date strictly earlier fails, so start and end on the same day
                     ' pass. The error is shown without cancelling, so focus still leaves.
                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_DtFinal, "A Data Final deve ser Maior que a Data Inicial.", ErrorIconAlignment.MiddleLeft)
