@@ -20,6 +20,7 @@ Partial Public Class frm_Financeiro_Conciliacao_Extrato_Manual
 
                     Dim rst As New Recordset
                     With rst
+                        Try
                         .ActiveConnection = CnBanco
                         ' A client-side cursor is needed so RecordCount below returns the real row
                         ' count instead of -1.
@@ -32,13 +33,13 @@ Partial Public Class frm_Financeiro_Conciliacao_Extrato_Manual
                         If Codigo_Usuario <> 0 Then
 
                             If Usa_Controle_Conta_Corrente = 0 Then
-                                ' AND binds tighter than OR here, so an account with
-                                ' X_EXIBIR_TODAS_FILIAIS = 1 matches whatever its branch or
+                                ' An account with X_EXIBIR_TODAS_FILIAIS = 1 matches whatever its
+                                ' branch, but only within the current
                                 ' company.
                                 _sql = "SELECT DS_CONTA_CORRENTE, CD_CONTA_CTB, DS_CONTA " & _
                                        "FROM DBO.SEL_FINANCEIRO_CONTA_CORRENTE " & _
-                                       "WHERE (X_ATIVO = 1) AND (CD_CONTA_CORRENTE = " & txt_Conta_Corrente.Text & ") AND (CD_FILIAL = " & Codigo_Filial & " AND CD_EMPRESA = " & Codigo_Empresa & " OR " & _
-                                       "X_EXIBIR_TODAS_FILIAIS = 1)"
+                                       "WHERE (X_ATIVO = 1) AND (CD_CONTA_CORRENTE = " & txt_Conta_Corrente.Text & ") AND (CD_FILIAL = " & Codigo_Filial & " OR " & _
+                                       "X_EXIBIR_TODAS_FILIAIS = 1) AND (CD_EMPRESA = " & Codigo_Empresa & ")"
                             Else
                                 ' A numeric group code restricts accounts to those granted to the
                                 ' user's group; otherwise the grants stored for the individual
@@ -78,7 +79,9 @@ Partial Public Class frm_Financeiro_Conciliacao_Extrato_Manual
                             Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Corrente, "", ErrorIconAlignment.MiddleLeft)
                         End If
 
-                        .Close()
+                        Finally
+                            Call Fechar_Recordset(rst)
+                        End Try
                     End With
                     rst = Nothing
                 ElseIf txt_Conta_Corrente.Text <> "" Then
@@ -192,6 +195,7 @@ Partial Public Class frm_Financeiro_Conciliacao_Extrato_Manual
 
                     Dim rst As New Recordset
                     With rst
+                        Try
                         .ActiveConnection = CnBanco
                         .CursorLocation = CursorLocationEnum.adUseClient
 
@@ -213,7 +217,9 @@ Partial Public Class frm_Financeiro_Conciliacao_Extrato_Manual
                             Provider_Erro(frm_Principal.ErrorProvider, txt_Grupo, "", ErrorIconAlignment.MiddleLeft)
                         End If
 
-                        .Close()
+                        Finally
+                            Call Fechar_Recordset(rst)
+                        End Try
                     End With
                     rst = Nothing
                 Else
