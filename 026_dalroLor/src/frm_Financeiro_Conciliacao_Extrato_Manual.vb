@@ -111,9 +111,9 @@ Partial Public Class frm_Financeiro_Conciliacao_Extrato_Manual
                     End If
                 End If
 
-                ' Only the start date decides whether a date range is applied; BETWEEN includes
-                ' both bounds.
-                If IsDate(Me.txt_DtInicial.Text) Then
+                ' A date range is applied only when both the start and end dates are valid; BETWEEN
+                ' includes both bounds.
+                If IsDate(Me.txt_DtInicial.Text) AndAlso IsDate(Me.txt_DtFinal.Text) Then
                     ' Dates are written as year-month-day so the SQL text does not depend on the
                     ' machine's regional date format.
                     Filtro_Extrato = Filtro_Extrato & " AND (DT_LANCAMENTO BETWEEN CONVERT(DATETIME, '" & Format(CDate(Me.txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(Me.txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
