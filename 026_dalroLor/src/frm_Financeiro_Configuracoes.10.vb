@@ -61,7 +61,7 @@ Partial Public Class frm_Financeiro_Configuracoes
                     ' The CD_TIPO_PAGAMENTO = 0 filter matches the one in the search form, so
                     ' typed codes and searched codes accept the same set of methods.
                     cnx = "SELECT * FROM TBL_FINANCEIRO_FORMAS_PAGAMENTO" &
-                          " WHERE CD_FORMA_PAGAMENTO = " & txtFormaPagamentoAVista.Text &
+                          " WHERE CD_FORMA_PAGAMENTO = " & CDec(txtFormaPagamentoAVista.Text).ToString(System.Globalization.CultureInfo.InvariantCulture) &
                           " AND CD_TIPO_PAGAMENTO = 0"
 
                     Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, RecTemp, cnx)
