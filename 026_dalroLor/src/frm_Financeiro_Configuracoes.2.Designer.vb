@@ -886,7 +886,7 @@ Partial Class frm_Financeiro_Configuracoes
         Me.cmb_Exibir_Adiantamento_Relatorios.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_Exibir_Adiantamento_Relatorios.FormattingEnabled = True
         Me.cmb_Exibir_Adiantamento_Relatorios.Items.AddRange(New Object() {"Não", "Sim"})
-        Me.cmb_Exibir_Adiantamento_Relatorios.Location = New System.Drawing.Point(361, 260)
+        Me.cmb_Exibir_Adiantamento_Relatorios.Location = New System.Drawing.Point(361, 236)
         Me.cmb_Exibir_Adiantamento_Relatorios.Name = "cmb_Exibir_Adiantamento_Relatorios"
         Me.cmb_Exibir_Adiantamento_Relatorios.Size = New System.Drawing.Size(60, 21)
         Me.cmb_Exibir_Adiantamento_Relatorios.TabIndex = 40
@@ -918,7 +918,7 @@ Partial Class frm_Financeiro_Configuracoes
         Me.cmb_Obrigatorio_Informar_Historico_CP.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_Obrigatorio_Informar_Historico_CP.FormattingEnabled = True
         Me.cmb_Obrigatorio_Informar_Historico_CP.Items.AddRange(New Object() {"Não", "Sim"})
-        Me.cmb_Obrigatorio_Informar_Historico_CP.Location = New System.Drawing.Point(361, 236)
+        Me.cmb_Obrigatorio_Informar_Historico_CP.Location = New System.Drawing.Point(361, 260)
         Me.cmb_Obrigatorio_Informar_Historico_CP.Name = "cmb_Obrigatorio_Informar_Historico_CP"
         Me.cmb_Obrigatorio_Informar_Historico_CP.Size = New System.Drawing.Size(60, 21)
         Me.cmb_Obrigatorio_Informar_Historico_CP.TabIndex = 41
