@@ -100,10 +100,10 @@ Partial Public Class frm_Financeiro_Configuracoes
 
     Private Sub Cancelar()
         Try
-            ' A numeric code reloads the stored record; otherwise the screen is cleared and reset
-            ' to defaults.
-            If IsNumeric(frm_Usuarios.lbl_Cod.Text) Then
-                Codigo_Pesquisado = frm_Usuarios.lbl_Cod.Text
+            ' When this form holds a loaded or saved record, its branch code reloads it; otherwise
+            ' the screen is cleared and reset to defaults.
+            If Vetor_Dados_Atual IsNot Nothing AndAlso Vetor_Dados_Atual.Length > 1 Then
+                Codigo_Pesquisado = Codigo_Filial
                 Call Localizar()
             Else
                 Call Type_Cast(Me)
