@@ -17,6 +17,7 @@ Partial Public Class frm_Financeiro_Configuracoes
     ''' in the matching label.
     ''' </summary>
     Private Sub txt_Conta_Corrente_Padrao_CHQ_Emitido_Validating(ByVal sender As Object, ByVal e As CancelEventArgs) Handles txt_Conta_Corrente_Padrao_CHQ_Emitido.Validating
+        Dim rst_Fin_Conta_Corrente As ADODB.Recordset = Nothing
         Try
             ' When the box holds exactly Variaveis.txt_DescCampo, the handler leaves without a
             ' lookup, without touching the label or error icon, and without cancelling, so focus
@@ -29,7 +30,7 @@ Partial Public Class frm_Financeiro_Configuracoes
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Conta Corrente Padrão Cheque Emitido."
                 ' Lets the status text repaint before the query blocks the UI thread.
                 Application.DoEvents()
-                Dim rst_Fin_Conta_Corrente As New ADODB.Recordset
+                rst_Fin_Conta_Corrente = New ADODB.Recordset
                 Dim Sql As String
                 With rst_Fin_Conta_Corrente
                     .ActiveConnection = ConexaoBd.CnBanco
@@ -86,8 +87,8 @@ Partial Public Class frm_Financeiro_Configuracoes
                         ' attempt.
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Corrente_Padrao_CHQ_Emitido, "", ErrorIconAlignment.MiddleLeft)
                     End If
-                    ' Closed here on the success and not-found paths. The Catch path does not
-                    ' reach this line.
+                    ' Closed here on the success and not-found paths. The Catch closes it when an
+                    ' exception skips this line.
                     .Close()
                 End With
                 rst_Fin_Conta_Corrente = Nothing
@@ -98,6 +99,7 @@ Partial Public Class frm_Financeiro_Configuracoes
         Catch Excecao As Exception
             ' An exception never sets e.Cancel, so focus may leave the box after a database error
             ' with the label unchanged.
+            Fechar_Recordset(rst_Fin_Conta_Corrente)
             Trata_Erros(Excecao.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -144,12 +146,13 @@ Partial Public Class frm_Financeiro_Configuracoes
     ''' Same check as the issued-cheque account, applied to the transfer account for issued cheques.
     ''' </summary>
     Private Sub txt_Conta_Corrente_Padrao_TRF_CHQ_Emitido_Validating(ByVal sender As Object, ByVal e As CancelEventArgs) Handles txt_Conta_Corrente_Padrao_TRF_CHQ_Emitido.Validating
+        Dim rst_Fin_Conta_Corrente As ADODB.Recordset = Nothing
         Try
             If txt_Conta_Corrente_Padrao_TRF_CHQ_Emitido.Text = Variaveis.txt_DescCampo Then Exit Sub
             If IsNumeric(txt_Conta_Corrente_Padrao_TRF_CHQ_Emitido.Text) Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Conta Corrente TRF Padrão Cheque Emitido."
                 Application.DoEvents()
-                Dim rst_Fin_Conta_Corrente As New ADODB.Recordset
+                rst_Fin_Conta_Corrente = New ADODB.Recordset
                 Dim Sql As String
                 With rst_Fin_Conta_Corrente
                     .ActiveConnection = ConexaoBd.CnBanco
@@ -194,6 +197,7 @@ Partial Public Class frm_Financeiro_Configuracoes
                 Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Corrente_Padrao_TRF_CHQ_Emitido, "", ErrorIconAlignment.MiddleLeft)
             End If
         Catch Excecao As Exception
+            Fechar_Recordset(rst_Fin_Conta_Corrente)
             Trata_Erros(Excecao.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -239,12 +243,13 @@ Partial Public Class frm_Financeiro_Configuracoes
     ''' Same check again, applied to the transfer account for received cheques.
     ''' </summary>
     Private Sub txt_Conta_Corrente_Padrao_TRF_CHQ_Recebido_Validating(ByVal sender As Object, ByVal e As CancelEventArgs) Handles txt_Conta_Corrente_Padrao_TRF_CHQ_Recebido.Validating
+        Dim rst_Fin_Conta_Corrente As ADODB.Recordset = Nothing
         Try
             If txt_Conta_Corrente_Padrao_TRF_CHQ_Recebido.Text = Variaveis.txt_DescCampo Then Exit Sub
             If IsNumeric(txt_Conta_Corrente_Padrao_TRF_CHQ_Recebido.Text) Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Conta Corrente Padrão Cheque Recebido."
                 Application.DoEvents()
-                Dim rst_Fin_Conta_Corrente As New ADODB.Recordset
+                rst_Fin_Conta_Corrente = New ADODB.Recordset
                 Dim Sql As String
                 With rst_Fin_Conta_Corrente
                     .ActiveConnection = ConexaoBd.CnBanco
@@ -289,6 +294,7 @@ Partial Public Class frm_Financeiro_Configuracoes
                 Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Corrente_Padrao_TRF_CHQ_Recebido, "", ErrorIconAlignment.MiddleLeft)
             End If
         Catch Excecao As Exception
+            Fechar_Recordset(rst_Fin_Conta_Corrente)
             Trata_Erros(Excecao.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
