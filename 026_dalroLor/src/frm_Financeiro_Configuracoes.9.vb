@@ -543,9 +543,11 @@ Partial Public Class frm_Financeiro_Configuracoes
 
             ' With no row, reading the field raises at EOF. A NULL cannot convert to Integer. Both
             ' cases end in the Catch.
-            RamoAtividade = Rst.Fields("NR_TIPO_EMPRESA").Value
-
-            Rst.Close()
+            Try
+                RamoAtividade = Rst.Fields("NR_TIPO_EMPRESA").Value
+            Finally
+                Fechar_Recordset(Rst)
+            End Try
             rs = Nothing
 
             Return RamoAtividade
