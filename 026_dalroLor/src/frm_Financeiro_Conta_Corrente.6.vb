@@ -10,8 +10,8 @@ Partial Public Class frm_Financeiro_Conta_Corrente
     ''' lbl_Entidade.
     ''' </summary>
     Private Sub txt_Entidade_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Entidade.Validating
+        Dim rs As Recordset = Nothing
         Try
-            Dim rs As Recordset
             Dim act As String
 
             ' When the text equals Variaveis.txt_DescCampo, validation ends without a query, and
@@ -47,8 +47,8 @@ Partial Public Class frm_Financeiro_Conta_Corrente
                     Provider_Erro(frm_Principal.ErrorProvider, txt_Entidade, "", ErrorIconAlignment.MiddleLeft)
                 End If
 
-                ' The recordset is closed only on this path. If an exception is raised earlier,
-                ' the catch below runs instead.
+                ' The recordset is closed here on success. If an exception is raised earlier,
+                ' the catch below closes it.
                 rs.Close() : rs = Nothing
 
             Else
@@ -61,6 +61,7 @@ Partial Public Class frm_Financeiro_Conta_Corrente
         Catch ex As Exception
             ' Exceptions are reported through Trata_Erros with the handler's name and are not
             ' rethrown. The field keeps whatever e.Cancel value was set before the failure.
+            Fechar_Recordset(rs)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -111,8 +112,8 @@ Partial Public Class frm_Financeiro_Conta_Corrente
     ''' a non-numeric code only shows an error.
     ''' </summary>
     Private Sub txt_Empresa_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Empresa.Validating
+        Dim rs As Recordset = Nothing
         Try
-            Dim rs As Recordset
             Dim act As String
 
             If txt_Empresa.Text = Variaveis.txt_DescCampo Then Exit Sub
@@ -147,6 +148,7 @@ Partial Public Class frm_Financeiro_Conta_Corrente
             End If
 
         Catch ex As Exception
+            Fechar_Recordset(rs)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -190,8 +192,8 @@ Partial Public Class frm_Financeiro_Conta_Corrente
     ''' Checks the ledger account against the chart of accounts and shows DS_CONTA in lbl_Conta_CTB.
     ''' </summary>
     Private Sub txt_Conta_CTB_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Conta_CTB.Validating
+        Dim rs As Recordset = Nothing
         Try
-            Dim rs As Recordset
             Dim act As String
 
             ' This check runs before the txt_DescCampo comparison below, so that comparison only
@@ -238,6 +240,7 @@ Partial Public Class frm_Financeiro_Conta_Corrente
             End If
 
         Catch ex As Exception
+            Fechar_Recordset(rs)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -282,8 +285,8 @@ Partial Public Class frm_Financeiro_Conta_Corrente
     ''' lbl_Tipo.
     ''' </summary>
     Private Sub txt_Tipo_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Tipo.Validating
+        Dim rs As Recordset = Nothing
         Try
-            Dim rs As Recordset
             Dim act As String
 
             ' Same order as the ledger account field: the non-numeric check comes first, so
@@ -324,6 +327,7 @@ Partial Public Class frm_Financeiro_Conta_Corrente
             End If
 
         Catch ex As Exception
+            Fechar_Recordset(rs)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -382,8 +386,8 @@ Partial Public Class frm_Financeiro_Conta_Corrente
     ''' layout combo on or off to match.
     ''' </summary>
     Private Sub txt_Bacen_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Bacen.Validating
+        Dim rs As Recordset = Nothing
         Try
-            Dim rs As Recordset
             Dim act As String
 
             ' When txt_Bacen holds Variaveis.txt_DescCampo, no lookup runs and the DDA layout
@@ -437,6 +441,7 @@ Partial Public Class frm_Financeiro_Conta_Corrente
             End If
 
         Catch ex As Exception
+            Fechar_Recordset(rs)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
