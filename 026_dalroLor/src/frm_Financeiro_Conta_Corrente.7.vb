@@ -343,7 +343,7 @@ Partial Public Class frm_Financeiro_Conta_Corrente
             Else
                 ' Non-numeric or blank text shows the required-code error but does not cancel, so
                 ' focus can still leave the box.
-                lbl_Entidade.Text = ""
+                lblEntidadeFinanceira.Text = ""
 
                 Call Provider_Erro(frm_Principal.ErrorProvider, txtEntidadeFinanceira, "Código da Entidade é Obrigatório.", ErrorIconAlignment.MiddleLeft)
 
