@@ -224,9 +224,9 @@ Partial Public Class frm_Financeiro_Conta_Corrente_Transferencias
 
                 If Not IsDBNull(.Fields("DS_MOEDA").Value) Then lblMoeda.Text = .Fields("DS_MOEDA").Value
 
-                ' txt_Operacao must hold a number here. If it is empty, CDbl throws and the outer
-                ' Catch reports the error.
-                If CDbl(txt_Operacao.Text) = 7 Then
+                ' The balances are shown only when txt_Operacao holds the number 7; an empty or
+                ' non-numeric operation skips them.
+                If IsNumeric(txt_Operacao.Text) AndAlso CDbl(txt_Operacao.Text) = 7 Then
                     If IsNumeric(txt_Conta_Corrente_Saida.Text) Then
                         ' Saldo Adiantamento do Cliente
                         Pr_TpDesp = Busca_Campo_Tabela(MethodBase.GetCurrentMethod().Name, Me.Name, "CD_ENTIDADE", "TBL_FINANCEIRO_CONTA_CORRENTE", "CD_CONTA_CORRENTE = " & txt_Conta_Corrente_Saida.Text, "", "")
