@@ -307,6 +307,8 @@ Partial Public Class frm_Financeiro_Conta_Corrente_Transferencias
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Name, 0, TbPesquisa, Sql)
                     Sql = String.Empty
 
+                    Try
+
                     ' Cancelling keeps focus in the box until a valid code for this company and
                     ' branch (or an all-branches account) is entered.
                     If TbPesquisa.RecordCount = 0 Then
@@ -341,8 +343,10 @@ Partial Public Class frm_Financeiro_Conta_Corrente_Transferencias
                         End If
                     End If
 
-                    TbPesquisa.Close()
-                    TbPesquisa = Nothing
+                    Finally
+                        Fechar_Recordset(TbPesquisa)
+                        TbPesquisa = Nothing
+                    End Try
 
                 Else
                     ' Non-numeric text opens the account search. If the search ends without a
@@ -387,8 +391,11 @@ Partial Public Class frm_Financeiro_Conta_Corrente_Transferencias
         Dim Cd_Entidade As String = "0"
         Dim Adiantamentos As String = "0"
 
-        If CDbl(txt_Operacao.Text) = 7 Then
+        If IsNumeric(txt_Operacao.Text) AndAlso CDbl(txt_Operacao.Text) = 7 Then
             If IsNumeric(txt_Conta_Corrente_Saida.Text) Then
+
+                Dim Pos As Integer = lbl_Conta_Corrente_Saida.Text.IndexOf(" - Saldo Atual: ")
+                If Pos >= 0 Then lbl_Conta_Corrente_Saida.Text = lbl_Conta_Corrente_Saida.Text.Substring(0, Pos)
 
                 Cd_Entidade = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Name, "CD_ENTIDADE", "TBL_FINANCEIRO_CONTA_CORRENTE", "CD_CONTA_CORRENTE = " & Literal_Conta_Corrente(txt_Conta_Corrente_Saida.Text), "", "")
 
