@@ -75,6 +75,7 @@ Partial Public Class frm_Financeiro_Conta_Corrente_Transferencias
           linha_sql = "SELECT DS_TABELA_CONTABIL FROM DBO.TBL_CONTABIL_TABELA_CONTABIL WHERE CD_TABELA_CONTABIL = " & txt_TabelaContabil.Text & " AND (NR_METODO_USO_MULTIPLA_CONTABILIZACAO = 0 OR NR_METODO_USO_MULTIPLA_CONTABILIZACAO = 2) "
 
           Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, limpa_Rs, linha_sql)
+          Try
 
           linha_sql = ""
 
@@ -86,12 +87,14 @@ Partial Public Class frm_Financeiro_Conta_Corrente_Transferencias
             e.Cancel = True
           Else
 
-            lbl_TabelaContabil.Text = .Fields("DS_TABELA_CONTABIL").Value
+            lbl_TabelaContabil.Text = .Fields("DS_TABELA_CONTABIL").Value & ""
             Call Provider_Erro(frm_Principal.ErrorProvider, txt_TabelaContabil, "", ErrorIconAlignment.MiddleLeft)
 
           End If
 
-          .Close()
+          Finally
+            Call Fechar_Recordset(limpa_Rs)
+          End Try
 
           limpa_Rs = Nothing
         End With
