@@ -224,11 +224,11 @@ Public Class frm_Financeiro_Convenios_Ocorrencias
     Private Sub Relatorio()
         Try
             '
-            If Not IsNumeric(txt_Codigo.Text) Then
+            If Not IsNumeric(lbl_Cod.Text) Then
                 '
                 Gravar(0)
                 '
-                If Not IsNumeric(txt_Codigo.Text) Then Exit Sub
+                If Not IsNumeric(lbl_Cod.Text) Then Exit Sub
 
             ElseIf (TbPermissoes.Fields("X_ALTERAR").Value = True) AndAlso (btn_Editar.Enabled = False) Then
 
