@@ -174,6 +174,7 @@ Public Class frm_Financeiro_Cooperativa_Bonificacao
                             Try
                                 ds.ActiveConnection = CnBanco
                                 ds.CursorLocation = CursorLocationEnum.adUseClient
+                                CnBanco.BeginTrans()
                                 Dim valorTotal As Decimal = calcularTotalLancamento(codigoNotas, valorBonificacao, lItensLancamentos)
 
                                 Dim Strsql As New StringBuilder
@@ -184,7 +185,7 @@ Public Class frm_Financeiro_Cooperativa_Bonificacao
                                               "CD_ORIGEM_DADOS, VL_TITULO_ORIGINAL, DS_REFERENTE, CD_TABELA_CONTABIL) ")
                                 Strsql.Append($"VALUES({Codigo_Empresa}, {Codigo_Filial}, {ent.codEntidade}, {codCarteira}, {codFormaPagamento}, ")
                                 Strsql.Append($"{Codigo_Usuario}, {Codigo_Usuario}, '{dataAtual}', '{txtDataB}', '{dataAtual}', " &
-                                              $"'{dataAtual}', '{descLancamento}', 'BON', 0, 0, {valorTotal.ToString.Replace(",", ".")}, 47, 10, '{valorTxt.ToString}', ")
+                                              $"'{dataAtual}', '{descLancamento}', 'BON', 0, 0, {valorTotal.ToString.Replace(",", ".")}, 47, {valorTotal.ToString.Replace(",", ".")}, '{valorTxt.ToString}', ")
 
                                 If String.IsNullOrWhiteSpace(txtTabelaContabil.Text) OrElse Not IsNumeric(txtTabelaContabil.Text) Then
                                     Strsql.Append($"null )")
@@ -192,7 +193,6 @@ Public Class frm_Financeiro_Cooperativa_Bonificacao
                                     Strsql.Append($"{CLng(txtTabelaContabil.Text)} ) ")
                                 End If
 
-                                CnBanco.BeginTrans()
                                 CnBanco.Execute(Strsql.ToString)
                                 CodGerado = Busca_Identity("TBL_FINANCEIRO_TITULOS_APAGAR")
 
@@ -227,6 +227,7 @@ Public Class frm_Financeiro_Cooperativa_Bonificacao
                                 ds.ActiveConnection = CnBanco
                                 ds.CursorLocation = CursorLocationEnum.adUseClient
 
+                                CnBanco.BeginTrans()
                                 Dim valorTotal As Decimal = calcularTotalLancamento(codigoNotas, valorBonificacao, lItensLancamentos)
                                 Dim Strsql As New StringBuilder
 
@@ -236,14 +237,13 @@ Public Class frm_Financeiro_Cooperativa_Bonificacao
                                               "CD_ORIGEM_DADOS, VL_TITULO_ORIGINAL, DS_REFERENTE, CD_TABELA_CONTABIL) ")
                                 Strsql.Append($"VALUES({Codigo_Empresa}, {Codigo_Filial}, {ent.codEntidade}, {codCarteira}, {codFormaPagamento}, ")
                                 Strsql.Append($"{Codigo_Usuario}, {Codigo_Usuario}, '{dataAtual}', '{txtDataB}', '{dataAtual}', " &
-                                              $"'{dataAtual}', '{descLancamento}', 'BON', 0, 0, {valorTotal.ToString.Replace(",", ".")}, 47, 10, '{valorTxt.ToString}', ")
+                                              $"'{dataAtual}', '{descLancamento}', 'BON', 0, 0, {valorTotal.ToString.Replace(",", ".")}, 47, {valorTotal.ToString.Replace(",", ".")}, '{valorTxt.ToString}', ")
                                 If String.IsNullOrWhiteSpace(txtTabelaContabil.Text) OrElse Not IsNumeric(txtTabelaContabil.Text) Then
                                     Strsql.Append($"null )")
                                 Else
                                     Strsql.Append($"{CLng(txtTabelaContabil.Text)} ) ")
                                 End If
 
-                                CnBanco.BeginTrans()
                                 CnBanco.Execute(Strsql.ToString)
 
                                 Dim id As Long = Busca_Identity("TBL_FINANCEIRO_TITULOS_ARECEBER")
@@ -309,7 +309,7 @@ Public Class frm_Financeiro_Cooperativa_Bonificacao
                     End If
                     Dim strSql As New StringBuilder
                     strSql.Append($"select {valorBonificacao.ToString.Replace(",", ".")} * NR_QUANTIDADE as vlTotal from SEL_NOTAS_EMITIDAS_ITENS ")
-                    strSql.Append($"where CD_NOTA in({descCodNotas}) group by VL_UNITARIO, NR_QUANTIDADE")
+                    strSql.Append($"where CD_NOTA in({descCodNotas})")
 
                     Dim dsInt As New DataSet
                     Dim bdInt As New BindingSource
@@ -326,6 +326,7 @@ Public Class frm_Financeiro_Cooperativa_Bonificacao
             End With
         Catch ex As Exception
             Call Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento " + MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+            Throw
         End Try
     End Function
 
@@ -349,9 +350,9 @@ Public Class frm_Financeiro_Cooperativa_Bonificacao
                         CType(ehtFormaPagamento.Child, ucPesquisaFormaPagamento).txtCodFormaPagamento.Text = .Fields("CD_FORMA_PAGAMENTO_GERA_CONTAS_APAGAR").Value
                         CType(ehtFormaPagamento.Child, ucPesquisaFormaPagamento).txbDescFormaPagamento.Text = retornarValorConsulta(Of String)("SELECT DS_FORMA_PAGAMENTO FROM TBL_FINANCEIRO_FORMAS_PAGAMENTO WHERE CD_FORMA_PAGAMENTO = " & .Fields("CD_FORMA_PAGAMENTO_GERA_CONTAS_APAGAR").Value, Nothing, False)
                     End If
-                    .Close()
-                    rstBanco = Nothing
                 End If
+                .Close()
+                rstBanco = Nothing
             End With
         Catch ex As Exception
             Call Trata_Erros(ex.Message + vbNewLine + "Natureza Do Evento: " + MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
@@ -424,7 +425,7 @@ Public Class frm_Financeiro_Cooperativa_Bonificacao
 
             strSql = ""
             Dim codFormaPagamento As Long = Long.Parse(CType(ehtFormaPagamento.Child, ucPesquisaFormaPagamento).txtCodFormaPagamento.Text)
-            frm_Principal.Text = "Aguarde... Verificando Método Títulos Vencidos Fim Semana."
+            frm_Principal.st_Status.Text = "Aguarde... Verificando Método Títulos Vencidos Fim Semana."
             System.Windows.Forms.Application.DoEvents()
             metodoFimSemana = Busca_Campo_Tabela(MethodBase.GetCurrentMethod.Name, Me.Name, "NR_METODO_TITULOS_VENCIDO_FIM_SEMANA", "TBL_FINANCEIRO_FORMAS_PAGAMENTO", "CD_FORMA_PAGAMENTO = " & codFormaPagamento, "", "")
             If Not IsNumeric(metodoFimSemana) Then metodoFimSemana = "0"
@@ -500,10 +501,11 @@ Public Class frm_Financeiro_Cooperativa_Bonificacao
                 rstParcelas = Nothing
             End With
 
-            frm_Principal.Text = "Pronto."
+            frm_Principal.st_Status.Text = "Pronto."
             System.Windows.Forms.Application.DoEvents()
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+            Throw
         End Try
         Return codLancamento
     End Function
@@ -524,7 +526,7 @@ Public Class frm_Financeiro_Cooperativa_Bonificacao
 
             strSql = ""
             Dim codFormaPagamento As Long = Long.Parse(CType(ehtFormaPagamento.Child, ucPesquisaFormaPagamento).txtCodFormaPagamento.Text)
-            frm_Principal.Text = "Aguarde... Verificando Método Títulos Vencidos Fim Semana."
+            frm_Principal.st_Status.Text = "Aguarde... Verificando Método Títulos Vencidos Fim Semana."
             System.Windows.Forms.Application.DoEvents()
             metodoFimSemana = Busca_Campo_Tabela(MethodBase.GetCurrentMethod.Name, Me.Name, "NR_METODO_TITULOS_VENCIDO_FIM_SEMANA", "TBL_FINANCEIRO_FORMAS_PAGAMENTO", "CD_FORMA_PAGAMENTO = " & codFormaPagamento, "", "")
             If Not IsNumeric(metodoFimSemana) Then metodoFimSemana = "0"
@@ -600,10 +602,11 @@ Public Class frm_Financeiro_Cooperativa_Bonificacao
                 rstParcelas = Nothing
             End With
 
-            frm_Principal.Text = "Pronto."
+            frm_Principal.st_Status.Text = "Pronto."
             System.Windows.Forms.Application.DoEvents()
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
+            Throw
         End Try
         Return codLancamento
     End Function
@@ -642,6 +645,7 @@ Public Class frm_Financeiro_Cooperativa_Bonificacao
                     Exit Sub
 
                 Case MsgBoxResult.Yes
+                    e.Cancel = True
                     Exit Sub
 
                 Case MsgBoxResult.No
