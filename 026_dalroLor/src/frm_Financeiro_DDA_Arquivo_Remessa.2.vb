@@ -177,28 +177,23 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
             ''Filtro Temporário.
             objString = "(CD_LANCAMENTO > 0)"
 
-            ' Each date range is applied only when its end date parses. Both ends are formatted as
+            ' Each date range is applied when its end date parses, and is open below when the start
+            ' date is blank. Both ends are formatted as
             ' yyyy-MM-dd, so the SQL text does not depend on the machine's regional date settings.
             ' Style 102 reads that form back as year, month, day.
             If IsDate(txt_DtFinal.Text) Then
-                objString = objString & " AND (DT_VENCIMENTO BETWEEN CONVERT(DATETIME, '" & _
-                                                                  Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & _
-                            "', 102) AND CONVERT(DATETIME, '" & _
-                                                                  Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
+                If IsDate(txt_DtInicial.Text) Then objString = objString & " AND (DT_VENCIMENTO >= CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102))"
+                objString = objString & " AND (DT_VENCIMENTO <= CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
             If IsDate(txt_DtFinal_Emissao.Text) Then
-                objString = objString & " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & _
-                                                                  Format(CDate(txt_DtInicial_Emissao.Text), "yyyy-MM-dd") & _
-                            "', 102) AND CONVERT(DATETIME, '" & _
-                                                                  Format(CDate(txt_DtFinal_Emissao.Text), "yyyy-MM-dd") & "', 102))"
+                If IsDate(txt_DtInicial_Emissao.Text) Then objString = objString & " AND (DT_EMISSAO >= CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial_Emissao.Text), "yyyy-MM-dd") & "', 102))"
+                objString = objString & " AND (DT_EMISSAO <= CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal_Emissao.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
             If IsDate(txt_DtFinal_Pagamento.Text) Then
-                objString = objString & " AND (DT_PAGAMENTO BETWEEN CONVERT(DATETIME, '" & _
-                                                                  Format(CDate(txt_DtInicial_Pagamento.Text), "yyyy-MM-dd") & _
-                            "', 102) AND CONVERT(DATETIME, '" & _
-                                                                  Format(CDate(txt_DtFinal_Pagamento.Text), "yyyy-MM-dd") & "', 102))"
+                If IsDate(txt_DtInicial_Pagamento.Text) Then objString = objString & " AND (DT_PAGAMENTO >= CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial_Pagamento.Text), "yyyy-MM-dd") & "', 102))"
+                objString = objString & " AND (DT_PAGAMENTO <= CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal_Pagamento.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
             ' The document range is applied only when the end value is not blank and both ends are
