@@ -208,6 +208,8 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
             End If
 
         Catch ex As Exception : Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
+        Finally
+            Call Fechar_Recordset(CnTabela)
         End Try
     End Sub
 
@@ -441,10 +443,10 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
                             _dsLinhaDigitavel = .Fields("DS_LINHA_DIGITAVEL").Value
                             ' A payment line is reported only when all three hold:
                             ' ValidarLinhaDigitavel rejects it, it does not start with "8", and
-                            ' DS_FORMA_PAGAMENTO_DDA is neither "35" nor "11". An empty value
-                            ' makes Substring throw, so the outer Catch ends the scan and returns
-                            ' only the messages gathered so far.
-                            If (Not Me.ValidarLinhaDigitavel(_dsLinhaDigitavel) = True And Not _dsLinhaDigitavel.Substring(0, 1) = "8") And (CnTemp.Fields("DS_FORMA_PAGAMENTO_DDA").Value <> "35" And CnTemp.Fields("DS_FORMA_PAGAMENTO_DDA").Value <> "11") Then
+                            ' DS_FORMA_PAGAMENTO_DDA is neither "35" nor "11". A NULL payment
+                            ' form counts as neither, and an empty value does not start with
+                            ' "8".
+                            If (Not Me.ValidarLinhaDigitavel(_dsLinhaDigitavel) = True AndAlso Not _dsLinhaDigitavel.StartsWith("8", StringComparison.Ordinal)) AndAlso (IsDBNull(CnTemp.Fields("DS_FORMA_PAGAMENTO_DDA").Value) OrElse (CnTemp.Fields("DS_FORMA_PAGAMENTO_DDA").Value <> "35" AndAlso CnTemp.Fields("DS_FORMA_PAGAMENTO_DDA").Value <> "11")) Then
                                 _dsErroExcecao_Linha_Digitavel += "Lançamento Nr:. " & .Fields("CD_LANCAMENTO").Value & ", Parcela:. " & .Fields("NR_PARCELA").Value & " está com a Linha Digitável inválida." & vbCrLf
                             End If
                         End If
