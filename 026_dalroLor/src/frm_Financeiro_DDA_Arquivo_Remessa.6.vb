@@ -208,7 +208,7 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
 
                         Dim verificaCasoDUP As Boolean = False
 
-                        If Busca_Count("TMP_FINANCEIRO_DDA_REMESSA", "(CD_USUARIO = " + CStr(Codigo_Usuario) + ") AND (X_GEROU_DDA = 1) AND (CD_BACEN_EMPRESA = 66) OR (SUBSTRING(DS_CODIGO_BARRA, 1, 3) = '341' OR SUBSTRING(DS_LINHA_DIGITAVEL,1,3) = '341')") > 0 Then
+                        If Busca_Count("TMP_FINANCEIRO_DDA_REMESSA", "(CD_USUARIO = " + CStr(Codigo_Usuario) + ") AND (X_GEROU_DDA = 1) AND ((CD_BACEN_EMPRESA = 66) OR (SUBSTRING(DS_CODIGO_BARRA, 1, 3) = '341' OR SUBSTRING(DS_LINHA_DIGITAVEL,1,3) = '341'))") > 0 Then
                             verificaCasoDUP = True
                         End If
 
@@ -221,10 +221,10 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
                             verificaTrtibutos = True
                         End If
 
-                        ' formaPagamento is read once, from the first selected row, and never
-                        ' reassigned inside the loop. Every row is therefore routed by this one
-                        ' value: the service settings at 285 and 312, the lstModalidades check at
-                        ' 331, and the segment O, J, N and A choices.
+                        ' formaPagamento is read here from the first selected row, and read again
+                        ' from each row at the start of the loop. Every row is therefore routed by
+                        ' its own value: the service settings at 285 and 312, the lstModalidades
+                        ' check at 331, and the segment O, J, N and A choices.
                         formaPagamento = CType(.Fields("DS_FORMA_PAGAMENTO_DDA").Value, String)
 
 
@@ -249,6 +249,7 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
 
                         Else
                             MsgBox("Não existe convênio vinculado a carteira autal." + vbNewLine + "Verifique o cadsatro da Carteira ." + txt_Carteira.Text, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, My.Application.Info.Title)
+                            .Close()
                             Exit Sub
                         End If
 
@@ -307,6 +308,7 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
                         While Not .EOF
 #Enable Warning BC42016 ' Conversão de "String" para "Integer".
                             Try
+                                formaPagamento = CType(.Fields("DS_FORMA_PAGAMENTO_DDA").Value, String)
                                 ' This block runs only on the first row that reaches the loop. The
                                 ' header, header control and base service settings it fills are
                                 ' reused for every later row, except where 312, 524, 901 or 1105
@@ -398,6 +400,7 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
                                         Dim nn = CodigoBarras.Length
                                         If Boleto = False Then
                                             MsgBox("Lançamento Nr:. " & .Fields("CD_LANCAMENTO").Value & ", Parcela:. " & .Fields("NR_PARCELA").Value & " está com o Código de Barras inválido." & vbNewLine & "Corrija os dados para gerar a remessa.", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, My.Application.Info.Title)
+                                            .Close()
                                             Exit Sub
                                         End If
                                     ElseIf Not IsDBNull(.Fields("DS_LINHA_DIGITAVEL").Value) Then
@@ -428,6 +431,7 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
                                         ' run for every typed line, even valid ones.
                                         If Boleto = False And LinhaDigitavel.Substring(0, 1) <> "8" And TemporariaDdaRemessaServico.BuscarFormaPagamentoDDA(CStr(TabelaBoleto.Fields("CD_LANCAMENTO").Value)) <> "35" And TemporariaDdaRemessaServico.BuscarFormaPagamentoDDA(CStr(TabelaBoleto.Fields("CD_LANCAMENTO").Value)) <> "11" Then
                                             MsgBox("Lançamento Nr:. " & .Fields("CD_LANCAMENTO").Value & ", Parcela:. " & .Fields("NR_PARCELA").Value & " está com a Linha Digitável inválida." & vbNewLine & "Corrija os dados para gerar a remessa.", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, My.Application.Info.Title)
+                                            .Close()
                                             Exit Sub
                                         End If
                                     End If
@@ -983,8 +987,8 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
                                 End If
 
                                 'GERAR NOTIFICAÇÂO 'É ITAÚ
-                                If NrBanco = CODIGO_BANCO_ITAU AndAlso formaPagamento = "16" OrElse formaPagamento = "17" _
-                                    OrElse formaPagamento = "18" OrElse formaPagamento = "35" Then
+                                If NrBanco = CODIGO_BANCO_ITAU AndAlso (formaPagamento = "16" OrElse formaPagamento = "17" _
+                                    OrElse formaPagamento = "18" OrElse formaPagamento = "35") Then
 
                                     SegmentoN.Controle = controleDevedor
                                     SegmentoN.Controle.Registro = 3
@@ -1088,6 +1092,7 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
                                         Dim nn = CodigoBarras.Length
                                         If Boleto = False Then
                                             MsgBox("Lançamento Nr:. " & .Fields("CD_LANCAMENTO").Value & ", Parcela:. " & .Fields("NR_PARCELA").Value & " está com o Código de Barras inválido." & vbNewLine & "Corrija os dados para gerar a remessa.", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, My.Application.Info.Title)
+                                            .Close()
                                             Exit Sub
                                         End If
                                     ElseIf Not IsDBNull(.Fields("DS_LINHA_DIGITAVEL").Value) Then
@@ -1098,6 +1103,7 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
                                         Dim nn = LinhaDigitavel.Length
                                         If Boleto = False And LinhaDigitavel.Substring(0, 1) <> "8" And TemporariaDdaRemessaServico.BuscarFormaPagamentoDDA(CStr(TabelaBoleto.Fields("CD_LANCAMENTO").Value)) <> "35" And TemporariaDdaRemessaServico.BuscarFormaPagamentoDDA(CStr(TabelaBoleto.Fields("CD_LANCAMENTO").Value)) <> "11" Then
                                             MsgBox("Lançamento Nr:. " & .Fields("CD_LANCAMENTO").Value & ", Parcela:. " & .Fields("NR_PARCELA").Value & " está com a Linha Digitável inválida." & vbNewLine & "Corrija os dados para gerar a remessa.", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, My.Application.Info.Title)
+                                            .Close()
                                             Exit Sub
                                         End If
                                     End If
