@@ -179,7 +179,7 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
 
                 ' An end date before the start date only sets an error and does not cancel. The
                 ' error is caught later by Verifica_ErrorProvider.
-                If CDate(txt_DtFinal_Emissao.Text) < CDate(txt_DtInicial_Emissao.Text) Then
+                If IsDate(txt_DtInicial_Emissao.Text) AndAlso CDate(txt_DtFinal_Emissao.Text) < CDate(txt_DtInicial_Emissao.Text) Then
                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_DtFinal_Emissao, "A Data Final deve ser Maior que a Data Inicial.")
                 Else
                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_DtInicial_Emissao, "")
@@ -216,7 +216,7 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
             ' printed remittances.
             For x = 0 To dgv_Titulos.RowCount - 1
 
-                cnBanco.Execute("UPDATE DBO.TMP_FINANCEIRO_DDA_REMESSA SET X_GEROU_DDA = " & Convert.ToInt32(dgv_Titulos.Rows(x).Cells("X_GEROU_DDA").Value) & " WHERE CD_LANCAMENTO = " & CLng(dgv_Titulos.Rows(x).Cells("CD_LANCAMENTO").Value) & " AND NR_PARCELA = " & CLng(dgv_Titulos.Rows(x).Cells("NR_PARCELA").Value))
+                cnBanco.Execute("UPDATE DBO.TMP_FINANCEIRO_DDA_REMESSA SET X_GEROU_DDA = " & Convert.ToInt32(dgv_Titulos.Rows(x).Cells("X_GEROU_DDA").Value) & " WHERE CD_LANCAMENTO = " & CLng(dgv_Titulos.Rows(x).Cells("CD_LANCAMENTO").Value) & " AND NR_PARCELA = " & CLng(dgv_Titulos.Rows(x).Cells("NR_PARCELA").Value) & " AND CD_USUARIO = " & Codigo_Usuario)
 
             Next
 
@@ -328,7 +328,7 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
 
         Try
             If e.KeyCode = Cd_Campo_Pesq Then
-                Call btn_Convenio_Click(sender, e)
+                Call btn_PesqArquivo_Click(sender, e)
             End If
         Catch EX As Exception
             Call Trata_Erros(EX.Message & vbNewLine & _
@@ -557,7 +557,7 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
                 End If
 
                 ' As with emission dates, an inverted range only flags the field.
-                If CDate(txt_DtFinal_Pagamento.Text) < CDate(txt_DtInicial_Pagamento.Text) Then
+                If IsDate(txt_DtInicial_Pagamento.Text) AndAlso CDate(txt_DtFinal_Pagamento.Text) < CDate(txt_DtInicial_Pagamento.Text) Then
                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_DtFinal_Pagamento, "A Data Final deve ser Maior que a Data Inicial.")
                 Else
                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_DtInicial_Pagamento, "")
