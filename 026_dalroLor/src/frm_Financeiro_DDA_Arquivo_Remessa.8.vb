@@ -114,11 +114,13 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
 
                 lblContaCorrente.Location = New Point(247, 238)
 
-                ' Wallet controls are re-enabled only for an empty field or a missing bank, not
-                ' when another bank is chosen.
+                ' Wallet controls are disabled for bank 033 and enabled for any other bank.
                 If dadosBacen.NumeroBancoBacen = "033" Then
                     txt_Carteira.Enabled = False
                     btn_Carteira.Enabled = False
+                Else
+                    txt_Carteira.Enabled = True
+                    btn_Carteira.Enabled = True
                 End If
             End If
 
