@@ -8,6 +8,8 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Retorno
     ''' current user, then reloads the list if at least one title was reversed.
     ''' </summary>
     Private Sub Excluir_Registro()
+        Dim Rst_Lancamento As Recordset = Nothing
+        Dim Rst_Baixas As Recordset = Nothing
         Try
             ' An empty grid leaves the method before any status text or recordsets are set up.
             If dgv_Titulos.RowCount <= 0 Then Exit Sub
@@ -16,8 +18,8 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Retorno
             ' Lets the status bar repaint before the database work blocks the UI thread.
             System.Windows.Forms.Application.DoEvents()
             '
-            Dim Rst_Lancamento As Recordset = New Recordset
-            Dim Rst_Baixas As Recordset = New Recordset
+            Rst_Lancamento = New Recordset
+            Rst_Baixas = New Recordset
             '
             Dim Sql As String = ""
             Dim Gravou As Boolean = False
@@ -92,7 +94,7 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Retorno
                                         ' keeps its row and does not set Gravou.
                                         System.Windows.Forms.Application.DoEvents()
                                         '
-                                        CnBanco.Execute("DELETE FROM DBO.TMP_FINANCEIRO_BOLETOS_RETORNO WHERE (CD_RETORNO = " & dgv_Titulos.Rows(i).Cells("CD_RETORNO").Value & ") AND " & _
+                                        CnBanco.Execute("DELETE FROM DBO.TMP_FINANCEIRO_DDA_RETORNO WHERE (CD_RETORNO = " & dgv_Titulos.Rows(i).Cells("CD_RETORNO").Value & ") AND " & _
                                                         "(CD_USUARIO = " & Codigo_Usuario & ")")
                                         '
                                         Gravou = True
@@ -129,6 +131,9 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Retorno
         Catch ex As Exception
             ' The method name is passed along so the error report shows which action failed.
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+            '
+            Call Fechar_Recordset(Rst_Baixas)
+            Call Fechar_Recordset(Rst_Lancamento)
         End Try
     End Sub
 
