@@ -141,7 +141,7 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Retorno
             ' input already queued.
             System.Windows.Forms.Application.DoEvents()
 
-            Diretorio_Padrao = "C\"
+            Diretorio_Padrao = "C:\"
 
             If Trim(Diretorio_Padrao) <> "" Then
 
@@ -241,7 +241,7 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Retorno
                 With RsConta_Contabil
                     If .RecordCount > 0 Then
                         ' Only the first row is used.
-                        Return .Fields("CD_CONTA").Value
+                        Busca_Conta_Contabil = .Fields("CD_CONTA").Value
                     End If
                     .Close()
                 End With
@@ -270,7 +270,7 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Retorno
                 With RsContas_Contabeis
                     If .RecordCount > 0 Then
                         ' This branch reads the customer account column, CD_CONTA_CTB_CLI.
-                        Return .Fields("CD_CONTA_CTB_CLI").Value
+                        Busca_Conta_Contabil = .Fields("CD_CONTA_CTB_CLI").Value
                     End If
                     .Close()
                 End With
