@@ -160,20 +160,21 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Retorno
 
                             If Nr_Layout_Dda = "500" AndAlso NrBanco = "237" Then
                                 If dgv_Titulos.Rows(i).Cells("DS_IDENTIFICACAO_OCORRENCIA").Value <> "PAGO" Then
-                                    Continue For
+                                    GoTo PROXIMA_LINHA
                                 End If
                             ElseIf Nr_Layout_Dda = "500" AndAlso NrBanco = "033" Then
                                 If dgv_Titulos.Rows(i).Cells("DS_IDENTIFICACAO_OCORRENCIA").Value <> "CRÉDITO OU DÉBITO EFETIVADO" Then
-                                    Continue For
+                                    GoTo PROXIMA_LINHA
                                 End If
                             Else
                                 If dgv_Titulos.Rows(i).Cells("DS_IDENTIFICACAO_OCORRENCIA").Value <> "00 - PAGAMENTO EFETUADO" Then
-                                    Continue For
+                                    GoTo PROXIMA_LINHA
                                 End If
                             End If
                         End If
 
                         Dim contaContabilCodigo As Integer
+                        Dim X_Baixado As Boolean = False
 
                         ' Index 0 uses the one typed account for every row. Otherwise the account
                         ' comes from the supplier of each launch.
@@ -251,24 +252,25 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Retorno
 
                                     VL_TOTAL_TITULOS_BAIXADO += CDbl(dgv_Titulos.Rows(i).Cells("VL_PAGO").Value)
                                     NR_TITULOS_BAIXADO += 1
+                                    X_Baixado = True
                                 End If
                             End With
                         End If
 
                         ' The balance is read back after the insert so the grid shows what remains
-                        ' of the bill. It is read and written by launch code only, not by parcel.
-                        Dim valorSaldo = retornarValorConsulta(Of Decimal)($"SELECT VL_SALDO FROM TBL_FINANCEIRO_TITULOS_APAGAR_PARCELAS WHERE CD_LANCAMENTO = {CD_LANCAMENTO_CONTAS_PAGAR}", 0D, False)
+                        ' of the bill. It is read and written by launch code and parcel.
+                        Dim valorSaldo = retornarValorConsulta(Of Decimal)($"SELECT VL_SALDO FROM TBL_FINANCEIRO_TITULOS_APAGAR_PARCELAS WHERE CD_LANCAMENTO = {CD_LANCAMENTO_CONTAS_PAGAR} AND NR_PARCELA = {NR_PARCELA_CONTAS_PAGAR}", 0D, False)
 
                         ' The decimal comma is turned into a point so the SQL literal parses, for
                         ' example 1234,5 becomes 1234.5.
                         Dim SQL_Saldo = "UPDATE TMP_FINANCEIRO_DDA_RETORNO SET VL_SALDO = " & Convert.ToDouble(valorSaldo).ToString.Replace(",", ".") &
-                                        " WHERE CD_LANCAMENTO = " & CD_LANCAMENTO_CONTAS_PAGAR
+                                        " WHERE CD_LANCAMENTO = " & CD_LANCAMENTO_CONTAS_PAGAR & " AND NR_PARCELA = " & NR_PARCELA_CONTAS_PAGAR
                         CnBanco.Execute(SQL_Saldo)
 
                         ' The split across cost centres happens only under cost regime 2, with
                         ' origin 14. The issue, launch and due dates all take the credit date of
                         ' the payment.
-                        If Nr_Regime_Apuracao_Custo = 2 Then
+                        If Nr_Regime_Apuracao_Custo = 2 AndAlso X_Baixado Then
                             frm_Principal.st_Status.Text = "Aguarde... Buscando Número de Parcelas Lançamento - " & CD_LANCAMENTO_CONTAS_PAGAR & "."
 
                             System.Windows.Forms.Application.DoEvents()
@@ -278,7 +280,7 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Retorno
                             Dim NR_PARCELAS_AReceber = Busca_Campo_Tabela(System.Reflection.MethodInfo.GetCurrentMethod().Name,
                                                                           Name,
                                                                           "NR_PARCELAS",
-                                                                          "TBL_FINANCEIRO_TITULOS_ARECEBER",
+                                                                          "TBL_FINANCEIRO_TITULOS_APAGAR",
                                                                           "CD_LANCAMENTO = " & CD_LANCAMENTO_CONTAS_PAGAR,
                                                                           "",
                                                                           "")
@@ -312,6 +314,7 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Retorno
                     End If
                 End If
 
+PROXIMA_LINHA:
                 dgv_Titulos.Rows(i).Selected = False
 
                 System.Windows.Forms.Application.DoEvents()
@@ -335,6 +338,8 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Retorno
 ' Reached only when some supplier has no ledger account.
 LABEL_01:
         Catch ex As Exception
+            Call Loading_Fim(False)
+
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name,
                              Me.Name,
                              Nothing)
@@ -427,12 +432,16 @@ LABEL_01:
 
     Private Function MontarMensagemFornecedoresSemContaContabil(listaContasSemContaContabil As List(Of LancamentoRetornoDDA))
         Dim contador As Integer = 0
+        Dim totalDistintos As Integer = listaContasSemContaContabil.[Select](Function(lancamento) New With {
+            Key lancamento.CodigoLancamento,
+            Key lancamento.NomeEntidade
+        }).Distinct().Count()
         Dim mensagemErro As StringBuilder = New StringBuilder()
         mensagemErro.Append($"{(If(listaContasSemContaContabil.Count > 1, "Os forncedores abaixo listados, não possuem ", "O forncedor abaixo listado, não possui"))} conta contábil vinculada, verifique!")
         mensagemErro.Append(vbCrLf)
 
         ' Distinct launch and name pairs are listed, at most ten. After the tenth, the remainder
-        ' is taken from the full, non-distinct list count, so 15 rows with 10 shown give "Mais 5".
+        ' is the count of distinct pairs not shown, and nothing is added when none remain.
         For Each lancamentoDistinto In listaContasSemContaContabil.[Select](Function(lancamento) New With {
             Key lancamento.CodigoLancamento,
             Key lancamento.NomeEntidade
@@ -442,8 +451,8 @@ LABEL_01:
             mensagemErro.Append($"{lancamentoDistinto.CodigoLancamento} - {lancamentoDistinto.NomeEntidade}")
 
             contador += 1
-            If contador > 9 Then
-                mensagemErro.Append($"Mais {listaContasSemContaContabil.Count - contador}")
+            If contador > 9 AndAlso totalDistintos > contador Then
+                mensagemErro.Append($"Mais {totalDistintos - contador}")
                 Exit For
             End If
         Next
