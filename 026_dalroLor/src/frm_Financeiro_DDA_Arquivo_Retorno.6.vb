@@ -295,12 +295,11 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Retorno
                     If Codigo_Usuario <> 0 Then
                         If Usa_Controle_Conta_Corrente = 0 Then
 
-                            ' AND binds tighter than OR, so an account passes when it belongs to
-                            ' the current branch and company, or when it has
-                            ' X_EXIBIR_TODAS_FILIAIS = 1 in any branch. For example, with
+                            ' An account passes when it belongs to the current company and to the
+                            ' current branch, or has X_EXIBIR_TODAS_FILIAIS = 1. For example, with
                             ' Codigo_Filial = 1, an active account of branch 2 with the flag set
                             ' is accepted.
-                            Sql = "SELECT DS_CONTA_CORRENTE FROM DBO.SEL_FINANCEIRO_CONTA_CORRENTE WHERE (X_ATIVO = 1) AND (CD_CONTA_CORRENTE = " & txt_Conta_Corrente.Text & ") AND (CD_FILIAL = " & Codigo_Filial & " AND CD_EMPRESA = " & Codigo_Empresa & " OR X_EXIBIR_TODAS_FILIAIS = 1)"
+                            Sql = "SELECT DS_CONTA_CORRENTE FROM DBO.SEL_FINANCEIRO_CONTA_CORRENTE WHERE (X_ATIVO = 1) AND (CD_CONTA_CORRENTE = " & txt_Conta_Corrente.Text & ") AND (CD_FILIAL = " & Codigo_Filial & " OR X_EXIBIR_TODAS_FILIAIS = 1) AND (CD_EMPRESA = " & Codigo_Empresa & ")"
                         Else
                             ' A numeric Cod_Grupo_Usuario checks access through the group table.
                             ' Otherwise access is checked per user through CD_CODUSUARIO. Both
@@ -500,7 +499,7 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Retorno
                 If Codigo_Pesquisado = 0 Then
                     If IsNumeric(dgv_Titulos.CurrentRow.Cells("NR_NOSSO_NUMERO").Value) Then
                         If dgv_Titulos.CurrentRow.Cells("NR_NOSSO_NUMERO").Value > 0 Then
-                            Codigo_Pesquisado = Busca_Campo_Tabela(System.Reflection.MethodInfo.GetCurrentMethod.Name, Name, "CD_LANCAMENTO", "TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS", "NR_NOSSO_NUMERO = " & dgv_Titulos.CurrentRow.Cells("NR_NOSSO_NUMERO").Value, "", "")
+                            Codigo_Pesquisado = Busca_Campo_Tabela(System.Reflection.MethodInfo.GetCurrentMethod.Name, Name, "CD_LANCAMENTO", "TBL_FINANCEIRO_TITULOS_APAGAR_PARCELAS", "NR_NOSSO_NUMERO = " & dgv_Titulos.CurrentRow.Cells("NR_NOSSO_NUMERO").Value, "", "")
                         End If
                     End If
 
