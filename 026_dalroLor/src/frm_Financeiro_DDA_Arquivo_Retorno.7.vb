@@ -289,11 +289,17 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Retorno
                 If Not IsNothing(_tabelaContabil) Then
                     lblTabelaContabil.Text = _tabelaContabil.Descricao
 
+                    Provider_Erro(frm_Principal.ErrorProvider, txtTabelaContabil, "", ErrorIconAlignment.MiddleLeft)
+                Else
+                    lblTabelaContabil.Text = ""
+                    Provider_Erro(frm_Principal.ErrorProvider, txtTabelaContabil, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft)
+                    e.Cancel = True
                 End If
 
 
             Else
                 lblTabelaContabil.Text = ""
+                Provider_Erro(frm_Principal.ErrorProvider, txtTabelaContabil, "", ErrorIconAlignment.MiddleLeft)
             End If
 
         Catch erro As Exception
