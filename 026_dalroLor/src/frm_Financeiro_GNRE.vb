@@ -128,6 +128,7 @@ Public Class frm_Financeiro_GNRE
                             vbCr & Trim(Me.txt_Carteira.Text) & " - " & Me.lbl_Carteira.Text,
                             vbCritical + vbOKOnly, My.Application.Info.Title)
 
+                Call Tb_Pesquisa.Close()
                 Exit Sub
             End If
 
@@ -352,7 +353,7 @@ Public Class frm_Financeiro_GNRE
             ElseIf e.KeyCode = Cd_InfoTab And e.Shift = 0 Then
                 e.Handled = False
 
-                Call Informacao_Tabelas(Me, "TBL_TECLAS_USUARIO", "")
+                Call Informacao_Tabelas(Me, "TBL_NOTAS_FATURAMENTO_GNRE", "")
             ElseIf e.KeyCode = Cd_Sair And e.Shift = 0 Then
                 e.Handled = False
 
@@ -697,6 +698,7 @@ Public Class frm_Financeiro_GNRE
                                     vbExclamation + vbOKOnly,
                                     My.Application.Info.Title)
 
+                        Call Tb_Gnre.Close()
                         Exit Sub
                     End If
                 End If
@@ -874,7 +876,10 @@ Public Class frm_Financeiro_GNRE
                 Resto = 0
                 Ajuste_Centavo = 0
 
-                If Transacao_Finalizar(Me) = False Then Exit Sub
+                If Transacao_Finalizar(Me) = False Then
+                    Call Tb_Pesquisa.Close()
+                    Exit Sub
+                End If
 
             Else
                 Call Transacao_Cancelar(Me)
@@ -883,6 +888,9 @@ Public Class frm_Financeiro_GNRE
                             "Forma de Pagamento Configurada para não Gerar Parcelas Financeiras." & vbNewLine &
                             "Verifique o Cadastro [Menu / Financeiro / Cadastros / Forma de Pagamento]",
                             vbExclamation + vbOKOnly, My.Application.Info.Title)
+
+                Call Tb_Pesquisa.Close()
+                Exit Sub
             End If
 
             Call Tb_Pesquisa.Close()
@@ -941,7 +949,7 @@ Public Class frm_Financeiro_GNRE
     End Sub
 
     Private Sub btn_Historico_Alteracoes_Click(sender As Object, e As EventArgs) Handles btn_Historico_Alteracoes.Click
-        If IsNumeric(frm_Usuarios.lbl_Cod.Text) Then
+        If IsNumeric(Me.lbl_Cod.Text) Then
             frm_Nome = Me.Name
 
             Call Centra_Pesquisa(frm_PesqLog_Alteracoes, "", False, False)
