@@ -655,7 +655,11 @@ Public Class frm_Financeiro_GNRE_CP
                 Vl_Centavos = 0
                 Vl_Ajuste = 0
 
-                If Not Transacao_Finalizar(Me) Then Exit Sub
+                If Not Transacao_Finalizar(Me) Then
+                    tb_FrmPagto.Close()
+                    tb_FrmPagto = Nothing
+                    Exit Sub
+                End If
 
             Else
                 Call Transacao_Cancelar(Me)
@@ -744,7 +748,7 @@ Public Class frm_Financeiro_GNRE_CP
     Private Sub btn_Historico_Alteracoes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Historico_Alteracoes.Click
 
         ' Log / Histórico de Alterações
-        If IsNumeric(frm_Usuarios.lbl_Cod.Text) Then
+        If IsNumeric(lbl_Cod.Text) Then
             frm_Nome = Me.Name
             Call Centra_Pesquisa(frm_PesqLog_Alteracoes, "", False, False)
         End If
@@ -929,9 +933,9 @@ Public Class frm_Financeiro_GNRE_CP
 
                 ' Sistema respeita configuração de filiais CARTEIRAS BOLETOS X FORMA PAGAMENTO
                 If validarFiliaisCarteiraPagamento Then
-                    SQL = CStr(ValidarFiliaisFormaPagamento(CInt(txt_FrPagto.Text), True, False))
+                    SQL = CStr(ValidarFiliaisFormaPagamento(CInt(txt_FrPagto.Text), False, True))
                 Else
-                    SQL = "SELECT DS_FORMA_PAGAMENTO FROM DBO.TBL_FINANCEIRO_FORMAS_PAGAMENTO WHERE CD_FORMA_PAGAMENTO = " & txt_FrPagto.Text & " AND (X_SOMENTE_VENDA = 1) AND X_ATIVO = 1"
+                    SQL = "SELECT DS_FORMA_PAGAMENTO FROM DBO.TBL_FINANCEIRO_FORMAS_PAGAMENTO WHERE CD_FORMA_PAGAMENTO = " & txt_FrPagto.Text & " AND (X_SOMENTE_COMPRA = 1) AND X_ATIVO = 1"
                 End If
 
                 Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, tb_FormPagto, SQL)
