@@ -98,8 +98,8 @@ Public Class frm_Financeiro_Impressao_Coletiva_Duplicata
             Sql = "(CD_LANCAMENTO > 0) AND (VL_PARCELA > 0)"
 
             If IsDate(txt_DtFinal_Emissao.Text) Then
-                Sql = Sql & " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial_Emissao.Text), "yyyy-MM-dd") & "', 102)" &
-                            " AND CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal_Emissao.Text), "yyyy-MM-dd") & "', 102))"
+                If IsDate(txt_DtInicial_Emissao.Text) Then Sql = Sql & " AND (DT_EMISSAO >= CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial_Emissao.Text), "yyyy-MM-dd") & "', 102))"
+                Sql = Sql & " AND (DT_EMISSAO <= CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal_Emissao.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
             If CDbl(txt_VlFinal.Text) > 0 Then
@@ -107,14 +107,15 @@ Public Class frm_Financeiro_Impressao_Coletiva_Duplicata
             End If
 
             If Trim(txt_NrDocumento_Final.Text) <> "" Then
-                Sql = Sql & " AND (NR_DOCUMENTO BETWEEN " & CDec(txt_NrDocumento_Inicial.Text) & " AND " & CDec(txt_NrDocumento_Final.Text) & ")"
+                If Trim(txt_NrDocumento_Inicial.Text) <> "" Then Sql = Sql & " AND (NR_DOCUMENTO >= " & CDec(txt_NrDocumento_Inicial.Text) & ")"
+                Sql = Sql & " AND (NR_DOCUMENTO <= " & CDec(txt_NrDocumento_Final.Text) & ")"
             End If
 
-            If IsNumeric(txt_Filial.Text) Then
+            If IsNumeric(Replace(txt_Filial.Text, ";", "")) Then
                 Sql = Sql & " AND (CD_FILIAL = " & Replace(txt_Filial.Text, ";", " OR CD_FILIAL = ") & ")"
             End If
 
-            If IsNumeric(txt_Entidade.Text) Then
+            If IsNumeric(Replace(txt_Entidade.Text, ";", "")) Then
                 Sql = Sql & " AND (CD_CLIENTE = " & Replace(txt_Entidade.Text, ";", " OR CD_CLIENTE = ") & ")"
             End If
 
@@ -599,10 +600,10 @@ Public Class frm_Financeiro_Impressao_Coletiva_Duplicata
             Dim Dt_Update As DataTable = Ds_Pedidos.Tables(0).GetChanges
 
             For Si_Linha = 0 To dgv_Titulos.RowCount - 1
-                ConexaoBd.CnBanco.Execute("UPDATE DBO.TMP_FINANCEIRO_TITULOS_ARECEBER_PARCELAS SET X_GERAR = " & Convert.ToInt32(dgv_Titulos.Rows(Si_Linha).Cells("X_GERAR").Value) & " WHERE CD_LANCAMENTO = " & dgv_Titulos.Rows(Si_Linha).Cells("CD_LANCAMENTO").Value & " AND NR_PARCELA = " & dgv_Titulos.Rows(Si_Linha).Cells("NR_PARCELA").Value)
+                ConexaoBd.CnBanco.Execute("UPDATE DBO.TMP_FINANCEIRO_TITULOS_ARECEBER_PARCELAS SET X_GERAR = " & Convert.ToInt32(dgv_Titulos.Rows(Si_Linha).Cells("X_GERAR").Value) & " WHERE CD_LANCAMENTO = " & dgv_Titulos.Rows(Si_Linha).Cells("CD_LANCAMENTO").Value & " AND NR_PARCELA = " & dgv_Titulos.Rows(Si_Linha).Cells("NR_PARCELA").Value & " AND CD_USUARIO = " & Codigo_Usuario)
             Next
 
-            If Busca_Count("TMP_FINANCEIRO_TITULOS_ARECEBER_PARCELAS", "X_GERAR = 1") < 1 Then
+            If Busca_Count("TMP_FINANCEIRO_TITULOS_ARECEBER_PARCELAS", "X_GERAR = 1 AND CD_USUARIO = " & Codigo_Usuario) < 1 Then
                 MsgBox("Não Existem Dados a Serem Listados." & vbCr & _
                        "Verifique seus critérios de pesquisa.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                 Call Procedures.Loading_Fim(False)
@@ -928,7 +929,7 @@ Public Class frm_Financeiro_Impressao_Coletiva_Duplicata
         Try
             If dgv_Titulos.Columns(e.ColumnIndex).Name = "X_GERAR" Then
                 dgv_Titulos.EndEdit()
-                ConexaoBd.CnBanco.Execute("UPDATE DBO.TMP_FINANCEIRO_TITULOS_ARECEBER_PARCELAS SET X_GERAR = " & Convert.ToInt32(dgv_Titulos.CurrentRow.Cells("X_GERAR").Value) & " WHERE CD_LANCAMENTO = " & dgv_Titulos.CurrentRow.Cells("CD_LANCAMENTO").Value & " AND NR_PARCELA = " & dgv_Titulos.CurrentRow.Cells("NR_PARCELA").Value)
+                ConexaoBd.CnBanco.Execute("UPDATE DBO.TMP_FINANCEIRO_TITULOS_ARECEBER_PARCELAS SET X_GERAR = " & Convert.ToInt32(dgv_Titulos.CurrentRow.Cells("X_GERAR").Value) & " WHERE CD_LANCAMENTO = " & dgv_Titulos.CurrentRow.Cells("CD_LANCAMENTO").Value & " AND NR_PARCELA = " & dgv_Titulos.CurrentRow.Cells("NR_PARCELA").Value & " AND CD_USUARIO = " & Codigo_Usuario)
             End If
         Catch ex As Exception
             Call Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, Nothing)
