@@ -205,7 +205,10 @@ Partial Public Class frm_Financeiro_Lancamentos_Diarios
             Application.DoEvents()
 
             If Comando = 0 Then
-                If btn_Novo.Enabled = False Then Exit Sub
+                If btn_Novo.Enabled = False Then
+                    frm_Principal.st_Status.Text = "Pronto."
+                    Exit Sub
+                End If
                 ' When Editar is disabled, the current entry is treated as unsaved, so the user is
                 ' asked before the form is cleared.
                 If btn_Editar.Enabled = False Then
