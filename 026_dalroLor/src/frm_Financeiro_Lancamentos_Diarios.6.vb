@@ -121,6 +121,8 @@ Partial Public Class frm_Financeiro_Lancamentos_Diarios
     ''' </summary>
     Private Sub Verifica_Conta_CTB_Conta_Corrente()
 
+        Dim rs As ADODB.Recordset = Nothing
+
         Try
 
             'VERIFICA CONTA CONTABIL DA CONTA CORRENTE 
@@ -135,7 +137,7 @@ Partial Public Class frm_Financeiro_Lancamentos_Diarios
             Application.DoEvents()
 
             Dim sql As String = ""
-            Dim rs As New ADODB.Recordset
+            rs = New ADODB.Recordset
 
             With rs
 
@@ -197,6 +199,8 @@ Partial Public Class frm_Financeiro_Lancamentos_Diarios
 
             ' Any exception in this method ends here. That includes a value field that cannot be
             ' compared with zero. The mark always goes on the bank account field, whatever failed.
+            Fechar_Recordset(rs)
+
             Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Corrente, "Código da Conta Corrente de Saída é Obrigatório.", ErrorIconAlignment.MiddleLeft)
 
         End Try
