@@ -7,6 +7,7 @@ Partial Public Class frm_Financeiro_Lancamentos_Diarios
 
     Private Sub txt_Conta_Corrente_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Conta_Corrente.Validating
 
+        Dim RTabela As Recordset = Nothing
         Try
             If txt_Conta_Corrente.Text = "" Then
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Corrente, "O Código da Conta Corrente de Saída é Obrigatório.", ErrorIconAlignment.MiddleLeft)
@@ -18,7 +19,7 @@ Partial Public Class frm_Financeiro_Lancamentos_Diarios
                 ' This lets the status text paint before the blocking query runs.
                 Application.DoEvents()
 
-                Dim RTabela As Recordset = New ADODB.Recordset
+                RTabela = New ADODB.Recordset
                 Dim SQL As String = ""
 
                 With RTabela
@@ -34,10 +35,10 @@ Partial Public Class frm_Financeiro_Lancamentos_Diarios
                         ' With Usa_Controle_Conta_Corrente = 0 no per-user or per-group access
                         ' filter is applied.
                         If Usa_Controle_Conta_Corrente = 0 Then
-                            ' AND binds tighter than OR here, so an account with
-                            ' X_EXIBIR_TODAS_FILIAIS = 1 matches for any company. The two grouped
-                            ' queries below still require CD_EMPRESA in both cases.
-                            SQL = "SELECT DS_CONTA_CORRENTE, CD_CONTA_CTB, DS_CONTA FROM DBO.SEL_FINANCEIRO_CONTA_CORRENTE WHERE (X_ATIVO = 1) AND (CD_CONTA_CORRENTE = " & txt_Conta_Corrente.Text & ") AND (CD_FILIAL = " & Codigo_Filial & " AND CD_EMPRESA = " & Codigo_Empresa & " OR X_EXIBIR_TODAS_FILIAIS = 1)"
+                            ' The OR is grouped with the branch test only, so an account with
+                            ' X_EXIBIR_TODAS_FILIAIS = 1 matches for any branch of the current
+                            ' company. The two grouped queries below also require CD_EMPRESA.
+                            SQL = "SELECT DS_CONTA_CORRENTE, CD_CONTA_CTB, DS_CONTA FROM DBO.SEL_FINANCEIRO_CONTA_CORRENTE WHERE (X_ATIVO = 1) AND (CD_CONTA_CORRENTE = " & txt_Conta_Corrente.Text & ") AND (CD_FILIAL = " & Codigo_Filial & " OR X_EXIBIR_TODAS_FILIAIS = 1) AND (CD_EMPRESA = " & Codigo_Empresa & ")"
                         Else
                             ' A numeric group code filters by the group's account access.
                             ' Otherwise access is checked against the individual user's own list.
@@ -105,8 +106,10 @@ Partial Public Class frm_Financeiro_Lancamentos_Diarios
             End If
 
         Catch ex As Exception
-            ' Exceptions are reported and not rethrown. Validation then ends with e.Cancel as it
-            ' was before the error.
+            ' Exceptions are reported and not rethrown. Validation is then cancelled, so focus
+            ' stays in the field.
+            e.Cancel = True
+            Fechar_Recordset(RTabela)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -136,6 +139,7 @@ Partial Public Class frm_Financeiro_Lancamentos_Diarios
         e.KeyChar = Funcoes.Letras(e.KeyChar, True)
     End Sub
     Private Sub txt_Historico_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Historico.Validating
+        Dim RTabela As Recordset = Nothing
         Try
             If txt_Historico.Text = "" Then
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_Historico, "O Código do Histórico é Obrigatório.", ErrorIconAlignment.MiddleLeft)
@@ -144,7 +148,7 @@ Partial Public Class frm_Financeiro_Lancamentos_Diarios
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Histórico Contábil."
                 Application.DoEvents()
 
-                Dim RTabela As Recordset = New ADODB.Recordset
+                RTabela = New ADODB.Recordset
                 Dim SQL As String
 
                 With RTabela
@@ -189,6 +193,8 @@ Partial Public Class frm_Financeiro_Lancamentos_Diarios
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_Historico, "", ErrorIconAlignment.MiddleLeft)
             End If
         Catch ex As Exception
+            e.Cancel = True
+            Fechar_Recordset(RTabela)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -249,6 +255,7 @@ Partial Public Class frm_Financeiro_Lancamentos_Diarios
         End Try
     End Sub
     Private Sub txt_Conta_Contabil_Saida_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Conta_Contabil_Saida.Validating
+        Dim RTabela As Recordset = Nothing
         Try
             ' The bank account must be filled before the outgoing ledger account is accepted. The
             ' error goes on the bank account field and the typed ledger code is discarded.
@@ -274,7 +281,7 @@ Partial Public Class frm_Financeiro_Lancamentos_Diarios
                     frm_Principal.st_Status.Text = "Aguarde... Pesquisando Conta Contábil Saída."
                     Application.DoEvents()
 
-                    Dim RTabela As Recordset = New ADODB.Recordset
+                    RTabela = New ADODB.Recordset
                     Dim SQL As String
 
                     With RTabela
@@ -320,6 +327,8 @@ Partial Public Class frm_Financeiro_Lancamentos_Diarios
                 End If
             End If
         Catch ex As Exception
+            e.Cancel = True
+            Fechar_Recordset(RTabela)
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
