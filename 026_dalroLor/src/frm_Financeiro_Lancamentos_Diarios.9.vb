@@ -79,6 +79,7 @@ Partial Public Class frm_Financeiro_Lancamentos_Diarios
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Contabil_Entrada, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
             End If
         Catch Exc As Exception
+            e.Cancel = True
             Call Trata_Erros(Exc.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -94,7 +95,7 @@ Partial Public Class frm_Financeiro_Lancamentos_Diarios
             ' validation.
             frm_Nome = Me.Name & "_Entrada"
             Call Centra_Pesquisa(frm_PesqContabil_Plano_Contas, "frm_Plano_Contas", False, False)
-            txt_Conta_Contabil_Saida_Validating(sender, New System.ComponentModel.CancelEventArgs)
+            txt_Conta_Contabil_Entrada_Validating(sender, New System.ComponentModel.CancelEventArgs)
         Catch Exc As Exception
             Call Trata_Erros(Exc.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
@@ -214,6 +215,7 @@ Partial Public Class frm_Financeiro_Lancamentos_Diarios
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Gerencial, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
             End If
         Catch Exc As Exception
+            e.Cancel = True
             Call Trata_Erros(Exc.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -470,6 +472,7 @@ Partial Public Class frm_Financeiro_Lancamentos_Diarios
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_Moeda, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
             End If
         Catch Exc As Exception
+            e.Cancel = True
             Call Trata_Erros(Exc.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
