@@ -195,9 +195,9 @@ Partial Public Class frm_Financeiro_Manutencao
 
     Private Sub X_Baixados_Click(sender As Object, e As EventArgs) Handles X_Baixados.Click
         Select Case Me.cmb_Exibir.Text
-            Case "Contas a Receber"
+            Case "TÍTULOS À RECEBER"
                 Contas_AReceber()
-            Case "Contas a Pagar"
+            Case "TÍTULOS À PAGAR"
                 Contas_APagar()
             Case "CHEQUES EMITIDOS"
                 Cheques_Emitidos()
@@ -283,11 +283,10 @@ Partial Public Class frm_Financeiro_Manutencao
                     ' Any nonzero value of this Byte switches the lookup to the per-group or
                     ' per-user access tables.
                     If Usa_Controle_Conta_Corrente = 0 Then
-                        ' SQL evaluates AND before OR. An account passes if it belongs to the
-                        ' current branch and company, or if it is flagged X_EXIBIR_TODAS_FILIAIS =
-                        ' 1 anywhere.
+                        ' An account passes if it belongs to the current company and to the
+                        ' current branch, or to any branch if flagged X_EXIBIR_TODAS_FILIAIS = 1.
                         Sql = "SELECT DS_CONTA_CORRENTE FROM DBO.SEL_FINANCEIRO_CONTA_CORRENTE WHERE (X_ATIVO = 1) AND " & _
-                              "(CD_CONTA_CORRENTE = " & txt_Conta_Corrente.Text & ") AND (CD_FILIAL = " & Codigo_Filial & " AND CD_EMPRESA = " & Codigo_Empresa & " OR X_EXIBIR_TODAS_FILIAIS = 1)"
+                              "(CD_CONTA_CORRENTE = " & txt_Conta_Corrente.Text & ") AND (CD_FILIAL = " & Codigo_Filial & " OR X_EXIBIR_TODAS_FILIAIS = 1) AND (CD_EMPRESA = " & Codigo_Empresa & ")"
                     Else
                         ' A numeric group code makes the group's access rows decide. Otherwise the
                         ' user's own rows in TBL_USUARIOS_ACESSOS_CONTA_CORRENTE decide. Both
