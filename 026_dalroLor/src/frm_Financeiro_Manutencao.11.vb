@@ -67,12 +67,13 @@ Partial Public Class frm_Financeiro_Manutencao
     End Sub
 
     Private Sub txt_Entidade_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_Entidade.Validating
+        Dim rec_Entidade As ADODB.Recordset = Nothing
         Try
             If txt_Entidade.Text = Variaveis.txt_DescCampo Then : Exit Sub : End If
             If IsNumeric(txt_Entidade.Text) = True Then
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Entidade."
                 Application.DoEvents()
-                Dim rec_Entidade As New ADODB.Recordset
+                rec_Entidade = New ADODB.Recordset
                 Dim RegistroSQL As String
                 With rec_Entidade
                     .ActiveConnection = CnBanco
@@ -99,6 +100,8 @@ Partial Public Class frm_Financeiro_Manutencao
             End If
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name)
+        Finally
+            Fechar_Recordset(rec_Entidade)
         End Try
     End Sub
 
@@ -163,7 +166,7 @@ Partial Public Class frm_Financeiro_Manutencao
 
                 If Format_Data(txt_DtFinal, txt_DtFinal.Text) = False Then : e.Cancel = True : Exit Sub : End If
 
-                If CDate(txt_DtFinal.Text) < CDate(txt_DtInicial.Text) Then
+                If IsDate(txt_DtInicial.Text) AndAlso CDate(txt_DtFinal.Text) < CDate(txt_DtInicial.Text) Then
                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_DtFinal, "A Data Final deve ser Maior que a Data Inicial.", ErrorIconAlignment.MiddleLeft)
                 Else
                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_DtInicial, "", ErrorIconAlignment.MiddleLeft)
@@ -231,7 +234,7 @@ Partial Public Class frm_Financeiro_Manutencao
 
                 If Format_Data(txt_DtEmissao_Final, txt_DtEmissao_Final.Text) = False Then : e.Cancel = True : Exit Sub : End If
 
-                If CDate(txt_DtEmissao_Final.Text) < CDate(txt_DtEmissao_Inicial.Text) Then
+                If IsDate(txt_DtEmissao_Inicial.Text) AndAlso CDate(txt_DtEmissao_Final.Text) < CDate(txt_DtEmissao_Inicial.Text) Then
                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_DtEmissao_Final, "A Data de Emissão Final deve ser Maior que a Data de Emissão Inicial.", ErrorIconAlignment.MiddleLeft)
                 Else
                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_DtEmissao_Inicial, "", ErrorIconAlignment.MiddleLeft)
@@ -299,7 +302,7 @@ Partial Public Class frm_Financeiro_Manutencao
 
                 If Format_Data(txtDtBaixaFinal, txtDtBaixaFinal.Text) = False Then : e.Cancel = True : Exit Sub : End If
 
-                If CDate(txtDtBaixaFinal.Text) < CDate(txtDtBaixaInicial.Text) Then
+                If IsDate(txtDtBaixaInicial.Text) AndAlso CDate(txtDtBaixaFinal.Text) < CDate(txtDtBaixaInicial.Text) Then
                     Call Provider_Erro(frm_Principal.ErrorProvider, txtDtBaixaFinal, "A Data de Baixa Final deve ser Maior que a Data de Baixa Inicial.", ErrorIconAlignment.MiddleLeft)
                 Else
                     Call Provider_Erro(frm_Principal.ErrorProvider, txtDtBaixaInicial, "", ErrorIconAlignment.MiddleLeft)
