@@ -124,7 +124,7 @@ Partial Public Class frm_Financeiro_Manutencao
                 End If
 
             Case "CHEQUES EMITIDOS"
-                Tipo_Dados = Busca_Campo_Tabela(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, "DATA_TYPE", "INFORMATION_SCHEMA.COLUMNS", "TABLE_NAME = 'TBL_FINANCEIRO_CHEQUES_RECEBIDOS' AND COLUMN_NAME = '" & Campo & "'", "", "")
+                Tipo_Dados = Busca_Campo_Tabela(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, "DATA_TYPE", "INFORMATION_SCHEMA.COLUMNS", "TABLE_NAME = 'TBL_FINANCEIRO_CHEQUES_EMITIDOS' AND COLUMN_NAME = '" & Campo & "'", "", "")
 
             Case "CHEQUES RECEBIDOS"
                 Tipo_Dados = Busca_Campo_Tabela(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, "DATA_TYPE", "INFORMATION_SCHEMA.COLUMNS", "TABLE_NAME = 'TBL_FINANCEIRO_CHEQUES_RECEBIDOS' AND COLUMN_NAME = '" & Campo & "'", "", "")
