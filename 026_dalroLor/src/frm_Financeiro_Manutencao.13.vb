@@ -7,7 +7,7 @@ Partial Public Class frm_Financeiro_Manutencao
     ''' Keeps lbl_VlSaldo_Total_Selecionado in step with the ticked rows. The total is adjusted per
     ''' click and never recomputed from the whole grid.
     ''' </summary>
-    Private Sub dgv_Pesquisa_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgv_Pesquisa.CellContentClick
+    Private Sub dgv_Pesquisa_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgv_Pesquisa.CellContentClick, dgv_Pesquisa.CellContentDoubleClick
         Try
 
             ' An empty grid resets the total to zero.
@@ -34,23 +34,23 @@ Partial Public Class frm_Financeiro_Manutencao
                             If Not IsDBNull(dgv_Pesquisa.CurrentRow.Cells("VL_SALDO").Value) Then
 
                                 If dgv_Pesquisa.CurrentRow.Cells("VL_SALDO").Value IsNot Nothing Then
-                                    ' The label text is the running total. VB converts it to
-                                    ' Double, adds, and writes it back, so it must always hold a
+                                    ' The label text is the running total. It is converted to
+                                    ' Decimal, added to, and written back, so it must always hold a
                                     ' number that parses in the current culture. For example,
                                     ' "100" plus a balance of 25.5 gives "125.5".
-                                    Me.lbl_VlSaldo_Total_Selecionado.Text += CDbl(dgv_Pesquisa.CurrentRow.Cells("VL_SALDO").Value)
+                                    Me.lbl_VlSaldo_Total_Selecionado.Text = CDec(Me.lbl_VlSaldo_Total_Selecionado.Text) + CDec(dgv_Pesquisa.CurrentRow.Cells("VL_SALDO").Value)
                                 End If
 
                             ElseIf Not IsDBNull(dgv_Pesquisa.CurrentRow.Cells("VL_PARCELA").Value) Then
 
                                 If dgv_Pesquisa.CurrentRow.Cells("VL_PARCELA").Value IsNot Nothing Then
-                                    Me.lbl_VlSaldo_Total_Selecionado.Text += CDbl(dgv_Pesquisa.CurrentRow.Cells("VL_PARCELA").Value)
+                                    Me.lbl_VlSaldo_Total_Selecionado.Text = CDec(Me.lbl_VlSaldo_Total_Selecionado.Text) + CDec(dgv_Pesquisa.CurrentRow.Cells("VL_PARCELA").Value)
                                 End If
 
                             ElseIf Not IsDBNull(dgv_Pesquisa.CurrentRow.Cells("_VL_TITULO").Value) Then
 
                                 If Not IsNothing(dgv_Pesquisa.CurrentRow.Cells("_VL_TITULO").Value) Then
-                                    Me.lbl_VlSaldo_Total_Selecionado.Text += CDbl(dgv_Pesquisa.CurrentRow.Cells("_VL_TITULO").Value)
+                                    Me.lbl_VlSaldo_Total_Selecionado.Text = CDec(Me.lbl_VlSaldo_Total_Selecionado.Text) + CDec(dgv_Pesquisa.CurrentRow.Cells("_VL_TITULO").Value)
                                 End If
 
                             End If
@@ -58,19 +58,19 @@ Partial Public Class frm_Financeiro_Manutencao
                             If Not IsDBNull(dgv_Pesquisa.CurrentRow.Cells("VL_SALDO").Value) Then
 
                                 If dgv_Pesquisa.CurrentRow.Cells("VL_SALDO").Value IsNot Nothing Then
-                                    Me.lbl_VlSaldo_Total_Selecionado.Text -= CDbl(dgv_Pesquisa.CurrentRow.Cells("VL_SALDO").Value)
+                                    Me.lbl_VlSaldo_Total_Selecionado.Text = CDec(Me.lbl_VlSaldo_Total_Selecionado.Text) - CDec(dgv_Pesquisa.CurrentRow.Cells("VL_SALDO").Value)
                                 End If
 
                             ElseIf Not IsDBNull(dgv_Pesquisa.CurrentRow.Cells("VL_PARCELA").Value) Then
 
                                 If dgv_Pesquisa.CurrentRow.Cells("VL_PARCELA").Value IsNot Nothing Then
-                                    Me.lbl_VlSaldo_Total_Selecionado.Text -= CDbl(dgv_Pesquisa.CurrentRow.Cells("VL_PARCELA").Value)
+                                    Me.lbl_VlSaldo_Total_Selecionado.Text = CDec(Me.lbl_VlSaldo_Total_Selecionado.Text) - CDec(dgv_Pesquisa.CurrentRow.Cells("VL_PARCELA").Value)
                                 End If
 
                             ElseIf Not IsDBNull(dgv_Pesquisa.CurrentRow.Cells("_VL_TITULO").Value) Then
 
                                 If Not IsNothing(dgv_Pesquisa.CurrentRow.Cells("_VL_TITULO").Value) Then
-                                    Me.lbl_VlSaldo_Total_Selecionado.Text -= CDbl(dgv_Pesquisa.CurrentRow.Cells("_VL_TITULO").Value)
+                                    Me.lbl_VlSaldo_Total_Selecionado.Text = CDec(Me.lbl_VlSaldo_Total_Selecionado.Text) - CDec(dgv_Pesquisa.CurrentRow.Cells("_VL_TITULO").Value)
                                 End If
 
                             End If
@@ -78,19 +78,19 @@ Partial Public Class frm_Financeiro_Manutencao
                     ElseIf Not IsDBNull(dgv_Pesquisa.CurrentRow.Cells("VL_SALDO").Value) Then
 
                         If dgv_Pesquisa.CurrentRow.Cells("VL_SALDO").Value IsNot Nothing Then
-                            Me.lbl_VlSaldo_Total_Selecionado.Text -= CDbl(dgv_Pesquisa.CurrentRow.Cells("VL_SALDO").Value)
+                            Me.lbl_VlSaldo_Total_Selecionado.Text = CDec(Me.lbl_VlSaldo_Total_Selecionado.Text) - CDec(dgv_Pesquisa.CurrentRow.Cells("VL_SALDO").Value)
                         End If
 
                     ElseIf Not IsDBNull(dgv_Pesquisa.CurrentRow.Cells("VL_PARCELA").Value) Then
 
                         If dgv_Pesquisa.CurrentRow.Cells("VL_PARCELA").Value IsNot Nothing Then
-                            Me.lbl_VlSaldo_Total_Selecionado.Text -= CDbl(dgv_Pesquisa.CurrentRow.Cells("VL_PARCELA").Value)
+                            Me.lbl_VlSaldo_Total_Selecionado.Text = CDec(Me.lbl_VlSaldo_Total_Selecionado.Text) - CDec(dgv_Pesquisa.CurrentRow.Cells("VL_PARCELA").Value)
                         End If
 
                     ElseIf Not IsDBNull(dgv_Pesquisa.CurrentRow.Cells("_VL_TITULO").Value) Then
 
                         If Not IsNothing(dgv_Pesquisa.CurrentRow.Cells("_VL_TITULO").Value) Then
-                            Me.lbl_VlSaldo_Total_Selecionado.Text -= CDbl(dgv_Pesquisa.CurrentRow.Cells("_VL_TITULO").Value)
+                            Me.lbl_VlSaldo_Total_Selecionado.Text = CDec(Me.lbl_VlSaldo_Total_Selecionado.Text) - CDec(dgv_Pesquisa.CurrentRow.Cells("_VL_TITULO").Value)
                         End If
 
                     End If
