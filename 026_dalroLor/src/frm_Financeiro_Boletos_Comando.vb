@@ -279,9 +279,9 @@ Public Class frm_Financeiro_Boletos_Comando
                 Else
                     '
                     Call Loading_Inicia(False)
-                    ' The delete filters on CD_COMANDO alone, so every row with this code is
-                    ' removed, whatever its NR_BANCO.
-                    Call Deleta_Dados("TBL_FINANCEIRO_BOLETOS_COMANDOS", "(CD_COMANDO = " & txt_Codigo.Text & ")")
+                    ' The delete filters on CD_COMANDO and NR_BANCO, so only the row shown on
+                    ' screen is removed.
+                    Call Deleta_Dados("TBL_FINANCEIRO_BOLETOS_COMANDOS", "(CD_COMANDO = " & txt_Codigo.Text & ") AND (NR_BANCO = '" & Replace(Me.ed_NrBanco.Text, "'", "''") & "')")
                     '
                 End If
             ElseIf MsgBox("Cancelar Cadastro?", _
@@ -644,6 +644,8 @@ Public Class frm_Financeiro_Boletos_Comando
                 '
                 frm_Nome = Me.Name
                 Call Centra_Pesquisa(frm_PesqFinanceiro_Boletos_Comandos, "frm_Financeiro_Boletos_Comando", False, False)
+                ' A record picked in the search starts with no previous snapshot.
+                If Codigo_Pesquisado > 0 Then ReDim Vetor_Dados_Anterior(0)
                 ' The bank number is recomputed from the combo before Localizar, because Localizar
                 ' filters on it.
                 Call Verifica_Tipo_Boleto()
@@ -932,6 +934,7 @@ Public Class frm_Financeiro_Boletos_Comando
                     VarSQL = String.Empty
                     If .RecordCount > 0 Then
                         Codigo_Pesquisado = .Fields("CD_COMANDO").Value
+                        ReDim Vetor_Dados_Anterior(0)
                         Call Localizar()
                     End If
                     .Close()
