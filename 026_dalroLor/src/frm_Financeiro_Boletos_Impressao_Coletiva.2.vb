@@ -86,17 +86,16 @@ Partial Public Class frm_Financeiro_Boletos_Impressao_Coletiva
                 Filtro = Filtro & " AND (" & Filtro_Renegociacao & ")"
             End If
 
-            ' Only the final date is tested. The initial field must also hold a date, or CDate
-            ' throws and the load stops in the handler below.
+            ' Only the final date is tested. A blank initial date leaves only the upper bound.
             If IsDate(txt_DtFinal.Text) Then
                 ' Style 102 reads the date as year first, matching the yyyy-MM-dd text, so the
                 ' locale does not change the comparison.
-                Filtro = Filtro & " AND (DT_VENCIMENTO BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102)" & " AND " & _
+                Filtro = Filtro & " AND (DT_VENCIMENTO " & If(IsDate(txt_DtInicial.Text), "BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102)" & " AND ", "<= ") & _
                                                                    "CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
             If IsDate(txt_DtFinal_Emissao.Text) Then
-                Filtro = Filtro & " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial_Emissao.Text), "yyyy-MM-dd") & "', 102)" & " AND " & _
+                Filtro = Filtro & " AND (DT_EMISSAO " & If(IsDate(txt_DtInicial_Emissao.Text), "BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial_Emissao.Text), "yyyy-MM-dd") & "', 102)" & " AND ", "<= ") & _
                                                                    "CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal_Emissao.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
@@ -131,9 +130,9 @@ Partial Public Class frm_Financeiro_Boletos_Impressao_Coletiva
             End If
 
             ' The range applies only when the final number is filled. An empty initial number
-            ' becomes NULL through Codigos_Filtro.
+            ' leaves only the upper bound.
             If Trim(txt_NrDocumento_Final.Text) <> "" Then
-                Filtro = Filtro & " AND (NR_DOCUMENTO BETWEEN " & Codigos_Filtro(txt_NrDocumento_Inicial.Text) & " AND " & Codigos_Filtro(txt_NrDocumento_Final.Text) & ")"
+                Filtro = Filtro & " AND (NR_DOCUMENTO " & If(Trim(txt_NrDocumento_Inicial.Text) = "", "<= ", "BETWEEN " & Codigos_Filtro(txt_NrDocumento_Inicial.Text) & " AND ") & Codigos_Filtro(txt_NrDocumento_Final.Text) & ")"
             End If
 
             ' Index 0 applies no filter, index 1 keeps titles whose remittance was generated, and
@@ -190,8 +189,8 @@ Partial Public Class frm_Financeiro_Boletos_Impressao_Coletiva
                     For I As Long = 0 To dgv_Titulos.RowCount - 1
                         If Not Variaveis.X_Exibir_Adiantamentos_Todas_Filiais Then
                             ' Rows are grouped per outgoing account, so a customer with advances
-                            ' on several accounts returns several rows and only the first row's
-                            ' balance is shown. When the flag is clear the sum is limited to the
+                            ' on several accounts returns several rows, whose balances are added
+                            ' below. When the flag is clear the sum is limited to the
                             ' current branch; otherwise it covers every branch of the company.
                             Sql_var = "SELECT ISNULL(SUM(VL_ENTRADA),0) - ISNULL(SUM(VL_SAIDA),0) AS VL_SALDO, CD_CONTA_CORRENTE_SAIDA FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS " & _
                                                   "WHERE (CD_EMPRESA = " & Codigo_Empresa & ") AND (CD_FILIAL = " & Codigo_Filial & ") " & _
@@ -210,7 +209,12 @@ Partial Public Class frm_Financeiro_Boletos_Impressao_Coletiva
                             Sql_var = String.Empty
 
                             If .RecordCount > 0 Then
-                                dgv_Titulos.Rows(I).Cells("VL_ADIANTAMENTO").Value = .Fields("VL_SALDO").Value
+                                Dim Vl_Saldo_Total As Double = 0
+                                Do While Not .EOF
+                                    Vl_Saldo_Total = Vl_Saldo_Total + CDbl(.Fields("VL_SALDO").Value)
+                                    .MoveNext()
+                                Loop
+                                dgv_Titulos.Rows(I).Cells("VL_ADIANTAMENTO").Value = Vl_Saldo_Total
                             Else
                                 ' A customer with no advance rows is shown with a zero balance
                                 ' instead of an empty cell.
