@@ -444,10 +444,10 @@ Public Class frm_Financeiro_Boletos_Intrucoes
 
                 If IsNumeric(.Fields("CD_INSTRUCAO").Value) Then txt_Codigo.Text = .Fields("CD_INSTRUCAO").Value
 
-                ' A NULL column leaves its text box unchanged.
-                If Not IsDBNull(.Fields("CD_INSTRUCAO_BANCO").Value) Then txt_Codigo_Instrucao_Banco.Text = .Fields("CD_INSTRUCAO_BANCO").Value
+                ' A NULL column clears its text box.
+                If Not IsDBNull(.Fields("CD_INSTRUCAO_BANCO").Value) Then txt_Codigo_Instrucao_Banco.Text = .Fields("CD_INSTRUCAO_BANCO").Value Else txt_Codigo_Instrucao_Banco.Text = ""
 
-                If Not IsDBNull(.Fields("DS_INSTRUCAO").Value) Then txt_Instrucao.Text = .Fields("DS_INSTRUCAO").Value
+                If Not IsDBNull(.Fields("DS_INSTRUCAO").Value) Then txt_Instrucao.Text = .Fields("DS_INSTRUCAO").Value Else txt_Instrucao.Text = ""
 
                 If IsDate(.Fields("DT_CADASTRO").Value) Then lbl_DtCadastro.Text = .Fields("DT_CADASTRO").Value
                 If IsDate(.Fields("DT_ATUALIZACAO").Value) Then lbl_DtAtualizacao.Text = .Fields("DT_ATUALIZACAO").Value
@@ -455,8 +455,8 @@ Public Class frm_Financeiro_Boletos_Intrucoes
                 frm_Principal.st_Status.Text = "Aguarde... Atualizando Relacionamentos."
                 System.Windows.Forms.Application.DoEvents()
 
-                If Not IsDBNull(.Fields("DS_LOGIN").Value) Then lbl_Usuario.Text = .Fields("DS_LOGIN").Value
-                If Not IsDBNull(.Fields("DS_LOGINAT").Value) Then lbl_UsuarioAt.Text = .Fields("DS_LOGINAT").Value
+                If Not IsDBNull(.Fields("DS_LOGIN").Value) Then lbl_Usuario.Text = .Fields("DS_LOGIN").Value Else lbl_Usuario.Text = ""
+                If Not IsDBNull(.Fields("DS_LOGINAT").Value) Then lbl_UsuarioAt.Text = .Fields("DS_LOGINAT").Value Else lbl_UsuarioAt.Text = ""
 
             End With
 
@@ -611,6 +611,8 @@ Public Class frm_Financeiro_Boletos_Intrucoes
 
                 frm_Nome = Me.Name
                 Centra_Pesquisa(frm_PesqFinanceiro_Boletos_Instrucoes, "frm_Financeiro_Boletos_Intrucoes")
+                ' A record picked in the search starts with no previous snapshot.
+                If Codigo_Pesquisado > 0 Then ReDim Vetor_Dados_Anterior(0)
 
                 ' Loads whatever Codigo_Pesquisado holds after the search screen returns.
                 ' Localizar exits on a negative value.
@@ -889,6 +891,7 @@ Public Class frm_Financeiro_Boletos_Intrucoes
                     ' unknown code leaves the screen as a new entry. A blank code does nothing.
                     If .RecordCount > 0 Then
                         Codigo_Pesquisado = .Fields("CD_INSTRUCAO").Value
+                        ReDim Vetor_Dados_Anterior(0)
                         Localizar()
                     End If
 
