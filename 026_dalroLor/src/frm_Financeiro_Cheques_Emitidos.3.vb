@@ -14,6 +14,8 @@ Partial Public Class frm_Financeiro_Cheques_Emitidos
     Private Sub Localizar()
         Try
             If Codigo_Pesquisado = 0 Then Exit Sub
+            ' A different record starts without a baseline, so its first load writes no history.
+            If lbl_Cod.Text <> CStr(Codigo_Pesquisado) Then ReDim Vetor_Dados_Anterior(0)
             Type_Cast(Me)
             frm_Principal.st_Status.Text = "Aguarde... Buscando Registro."
             Application.DoEvents()
@@ -218,10 +220,10 @@ $"CAST('{LancamentoOriginal.ToString("s")}' AS DATE), DS_NOMINAL, DS_UTILIZACAO,
 
             If Get_Situacao_Periodo_Contabil_Fiscal(Codigo_Empresa, txt_Filial.Text, txt_DtLancamento.Text) Then Exit Sub
 
-            Condicao = "NR_CHEQUE = " & Numero_Sql(txt_Documento.Text) & " AND CD_ENTIDADE_CHEQUE = " & Numero_Sql(txt_Entidade.Text) & ""
-
-            If Not X_Permite_Exclusao_Cheque_Vinculado_Baixa Then
-                Condicao += " AND CD_BACEN_CHEQUE = " & Numero_Sql(Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "CD_BACEN", "TBL_FINANCEIRO_CONTA_CORRENTE", "CD_CONTA_CORRENTE = " & Numero_Sql(txt_Conta_Corrente.Text), "", "")) & ""
+            If Not X_Permite_Exclusao_Cheque_Vinculado_Baixa AndAlso IsNumeric(lbl_Cod.Text) Then
+                Condicao = "NR_CHEQUE = " & Numero_Sql(txt_Documento.Text) & " AND CD_ENTIDADE_CHEQUE = " & Numero_Sql(txt_Entidade.Text) & ""
+                Dim Cd_Bacen As String = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "CD_BACEN", "TBL_FINANCEIRO_CONTA_CORRENTE", "CD_CONTA_CORRENTE = " & Numero_Sql(txt_Conta_Corrente.Text), "", "")
+                If IsNumeric(Cd_Bacen) Then Condicao += " AND CD_BACEN_CHEQUE = " & Numero_Sql(Cd_Bacen) & ""
                 If Busca_Count("TBL_FINANCEIRO_TITULOS_APAGAR_BAIXAS", Condicao) > 0 Then
                     MsgBox("Cheque Possui Vínculo à Uma Baixa de Título. Impossível Excluir Segundo as Configurações Financeiras.", MsgBoxStyle.Information, My.Application.Info.Title)
                     Exit Sub
@@ -266,17 +268,16 @@ $"CAST('{LancamentoOriginal.ToString("s")}' AS DATE), DS_NOMINAL, DS_UTILIZACAO,
 
             If Not IsNumeric(txt_Documento.Text) Then Provider_Erro(frm_Principal.ErrorProvider, Me.txt_Documento, "O Número do Documento é Obrigatório.", ErrorIconAlignment.MiddleLeft)
 
-            If CDbl(txt_VlCheque.Text) = 0 Then Provider_Erro(frm_Principal.ErrorProvider, Me.txt_VlCheque, "O Valor do Cheque tem que ser maior que zero.", ErrorIconAlignment.MiddleLeft)
+            If Not IsNumeric(txt_VlCheque.Text) OrElse CDbl(txt_VlCheque.Text) <= 0 Then Provider_Erro(frm_Principal.ErrorProvider, Me.txt_VlCheque, "O Valor do Cheque tem que ser maior que zero.", ErrorIconAlignment.MiddleLeft)
 
             If Get_Situacao_Periodo_Contabil_Fiscal(Codigo_Empresa, txt_Filial.Text, txt_DtLancamento.Text) Then Exit Sub
             If cmb_Baixado.SelectedIndex = 1 Then
                 If Not IsDate(txt_DtBaixa.Text) Then
                     Provider_Erro(frm_Principal.ErrorProvider, Me.txt_DtBaixa, "A Data de Baixa Do Cheque é Obrigatória.", ErrorIconAlignment.MiddleLeft)
-                    If Nr_Metodo_Periodo_Contabil = 0 Then
-                        If Get_Situacao_Periodo_Contabil_Fiscal(Codigo_Empresa, txt_Filial.Text, txt_DtBaixa.Text) Then Exit Sub
-                    Else
-                        If Get_Situacao_Periodo_Contabil_Fiscal(Codigo_Empresa, txt_Filial.Text, lbl_DtCadastro.Text) Then Exit Sub
-                    End If
+                ElseIf Nr_Metodo_Periodo_Contabil = 0 Then
+                    If Get_Situacao_Periodo_Contabil_Fiscal(Codigo_Empresa, txt_Filial.Text, txt_DtBaixa.Text) Then Exit Sub
+                Else
+                    If Get_Situacao_Periodo_Contabil_Fiscal(Codigo_Empresa, txt_Filial.Text, lbl_DtCadastro.Text) Then Exit Sub
                 End If
             End If
 
