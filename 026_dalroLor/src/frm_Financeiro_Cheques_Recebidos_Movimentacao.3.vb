@@ -474,8 +474,8 @@ Partial Public Class frm_Financeiro_Cheques_Recebidos_Movimentacao
     Private Sub Atualiza_Item()
         ' Renumbers CD_ITEM as 1, 2, 3… in the order the rows are read. For example, items 3, 5, 8
         ' become 1, 2, 3.
+        Dim RsAtualiza As New Recordset
         Try
-            Dim RsAtualiza As New Recordset
             Dim Sql As String
 
             'Itens
@@ -510,6 +510,7 @@ Partial Public Class frm_Financeiro_Cheques_Recebidos_Movimentacao
             RsAtualiza = Nothing
 
         Catch ex As Exception
+            Fechar_Recordset(RsAtualiza)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
