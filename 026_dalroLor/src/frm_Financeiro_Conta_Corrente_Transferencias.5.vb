@@ -167,7 +167,7 @@ Partial Public Class frm_Financeiro_Conta_Corrente_Transferencias
                                                     "VALUES (" & CLng(txt_Entidade.Text) & ", " & CLng(txt_Conta_Corrente_Entrada.Text) & ", " &
                                                                CLng(txt_Conta_Corrente_Saida.Text) & ", " & Codigo_Empresa & ", " & Codigo_Filial & ", " &
                                                                Replace(CDbl(txt_VlTransferencia.Text), ",", ".") & ", " &
-                                                               "CONVERT(DATETIME, '" & Format(CDate(txt_DtLancamento.Text), "yyyy/MM/dd") & "',102), " &
+                                                               "CONVERT(DATETIME, '" & Format(dataValida, "yyyy/MM/dd") & "',102), " &
                                                                Codigo_Pesquisado & ", '" & strReferente & "', 1)")
             End If
             If CDbl(txt_Operacao.Text) = 3 Then
@@ -189,7 +189,7 @@ Partial Public Class frm_Financeiro_Conta_Corrente_Transferencias
                                                     "VALUES (" & CLng(txt_Entidade.Text) & ", " & CLng(txt_Conta_Corrente_Entrada.Text) & ", " &
                                                                CLng(txt_Conta_Corrente_Saida.Text) & ", " & Codigo_Empresa & ", " & Codigo_Filial & ", " &
                                                                Replace(CDbl(txt_VlTransferencia.Text), ",", ".") & ", " &
-                                                               "CONVERT(DATETIME, '" & Format(CDate(txt_DtLancamento.Text), "yyyy/MM/dd") & "',102), " &
+                                                               "CONVERT(DATETIME, '" & Format(dataValida, "yyyy/MM/dd") & "',102), " &
                                                                Codigo_Pesquisado & ", '" & strReferente & "', 1)")
             End If
             If xCopiarDesdobroCopiarRegistro Then
