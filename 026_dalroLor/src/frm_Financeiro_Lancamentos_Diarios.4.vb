@@ -64,7 +64,7 @@ Partial Public Class frm_Financeiro_Lancamentos_Diarios
             End If
 
             'VERIFICA SE EXISTE ALGUM PERÍODO CONTÁBIL FISCAL ABERTO PARA INFORMAÇÃO DA FILIAL E DATA DO LANÇAMENTO...
-            If Get_Situacao_Periodo_Contabil_Fiscal(Codigo_Empresa, CInt(txt_Filial.Text), txt_DtLancamento.Text) = True Then Exit Sub
+            If IsNumeric(txt_Filial.Text) AndAlso Get_Situacao_Periodo_Contabil_Fiscal(Codigo_Empresa, CInt(txt_Filial.Text), txt_DtLancamento.Text) = True Then Exit Sub
 
             ' Runs before the error-provider check, so anything it flags also blocks the save.
             Verifica_Conta_CTB_Conta_Corrente()
