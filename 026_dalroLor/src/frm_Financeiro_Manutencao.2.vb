@@ -114,13 +114,13 @@ Partial Public Class frm_Financeiro_Manutencao
             If X_Vencidos.Checked = True Then
                 strSQL = strSQL + " AND (DT_VENCIMENTO < CONVERT(DATETIME, '" + Format(Busca_DataHora_Servidor(1), "yyyy-MM-dd") + "', 102)) AND (VL_SALDO > 0)"
             Else
-                ' Compares strictly before and after the date from Busca_DataHora_Servidor(1), so
-                ' installments due on exactly that date match neither side.
+                ' Compares before, and on or after, the date from Busca_DataHora_Servidor(1), so
+                ' installments due on exactly that date are included.
                 If X_EmAberto.Checked = True Then
                     ' The OR pair is wrapped in its own parentheses so it does not split the
                     ' surrounding AND conditions.
                     strSQL = strSQL + " AND (DT_VENCIMENTO < CONVERT(DATETIME, '" + Format(Busca_DataHora_Servidor(1), "yyyy-MM-dd") + "', 102)" _
-                                    + " OR DT_VENCIMENTO > CONVERT(DATETIME, '" + Format(Busca_DataHora_Servidor(1), "yyyy-MM-dd") + "', 102))" _
+                                    + " OR DT_VENCIMENTO >= CONVERT(DATETIME, '" + Format(Busca_DataHora_Servidor(1), "yyyy-MM-dd") + "', 102))" _
                                     + " AND VL_SALDO > 0"
                 Else
                     ' Paid installments are found by a zero balance, not by the X_BAIXADO flag
@@ -189,7 +189,7 @@ Partial Public Class frm_Financeiro_Manutencao
             End If
         End If
 
-        If Trim(txt_NrDocumento_Final.Text) <> "" Then
+        If Filtra_Codigos(txt_NrDocumento_Final.Text) <> "" AndAlso Filtra_Codigos(txt_NrDocumento_Inicial.Text) <> "" Then
             strSQL = strSQL + " AND (NR_DOCUMENTO BETWEEN " + Filtra_Codigos(txt_NrDocumento_Inicial.Text) + " AND " + Filtra_Codigos(txt_NrDocumento_Final.Text) + ")"
         End If
 
