@@ -262,7 +262,7 @@ Partial Public Class frmAcertoFinanceiroChequesRecebidos
             If _controlarContaCorrente Then
                 ' The parentheses keep the OR inside, so accounts shown to all branches are
                 ' included without dropping the active filter.
-                Consulta = $"SELECT DS_CONTA_CORRENTE FROM DBO.SEL_FINANCEIRO_CONTA_CORRENTE WHERE (X_ATIVO = 1) AND (CD_CONTA_CORRENTE = {CodigoContaCorrente}) AND (CD_FILIAL = {_codigoFilial} AND CD_EMPRESA = {Codigo_Empresa} OR X_EXIBIR_TODAS_FILIAIS = 1)"
+                Consulta = $"SELECT DS_CONTA_CORRENTE FROM DBO.SEL_FINANCEIRO_CONTA_CORRENTE WHERE (X_ATIVO = 1) AND (CD_CONTA_CORRENTE = {CodigoContaCorrente}) AND (CD_FILIAL = {_codigoFilial} OR X_EXIBIR_TODAS_FILIAIS = 1) AND (CD_EMPRESA = {Codigo_Empresa})"
             Else
                 If IsNumeric(Variaveis.Cod_Grupo_Usuario) Then
                     Consulta = $"SELECT dbo.TBL_FINANCEIRO_CONTA_CORRENTE.DS_CONTA_CORRENTE FROM dbo.TBL_FINANCEIRO_CONTA_CORRENTE INNER JOIN dbo.TBL_USUARIOS_GRUPO_ACESSOS_CONTA_CORRENTE ON dbo.TBL_FINANCEIRO_CONTA_CORRENTE.CD_CONTA_CORRENTE = dbo.TBL_USUARIOS_GRUPO_ACESSOS_CONTA_CORRENTE.CD_CONTA_CORRENTE WHERE (dbo.TBL_FINANCEIRO_CONTA_CORRENTE.X_ATIVO = 1) AND (dbo.TBL_USUARIOS_GRUPO_ACESSOS_CONTA_CORRENTE.CD_GRUPO = {Cod_Grupo_Usuario}) AND (dbo.TBL_USUARIOS_GRUPO_ACESSOS_CONTA_CORRENTE.CD_CONTA_CORRENTE = {CodigoContaCorrente}) AND (dbo.TBL_FINANCEIRO_CONTA_CORRENTE.CD_FILIAL = {_codigoFilial}) AND (dbo.TBL_FINANCEIRO_CONTA_CORRENTE.CD_EMPRESA = {Codigo_Empresa})"
@@ -314,7 +314,7 @@ Partial Public Class frmAcertoFinanceiroChequesRecebidos
             Consulta = $"SELECT DS_CONTA_CORRENTE FROM DBO.SEL_FINANCEIRO_CONTA_CORRENTE WHERE (X_TRANSITORIA = 1) AND (CD_CONTA_CORRENTE = {CodigoContaCorrente}) AND (CD_FILIAL = {_codigoFilial}) AND (CD_EMPRESA = {Codigo_Empresa})"
         Else
             If _controlarContaCorrente Then
-                Consulta = $"SELECT DS_CONTA_CORRENTE FROM DBO.SEL_FINANCEIRO_CONTA_CORRENTE WHERE (X_TRANSITORIA = 1) AND (CD_CONTA_CORRENTE = {CodigoContaCorrente}) AND (CD_FILIAL = {_codigoFilial} AND CD_EMPRESA = {Codigo_Empresa} OR X_EXIBIR_TODAS_FILIAIS = 1)"
+                Consulta = $"SELECT DS_CONTA_CORRENTE FROM DBO.SEL_FINANCEIRO_CONTA_CORRENTE WHERE (X_TRANSITORIA = 1) AND (CD_CONTA_CORRENTE = {CodigoContaCorrente}) AND (CD_FILIAL = {_codigoFilial} OR X_EXIBIR_TODAS_FILIAIS = 1) AND (CD_EMPRESA = {Codigo_Empresa})"
             Else
                 Prefixo = "dbo.TBL_FINANCEIRO_CONTA_CORRENTE."
                 If IsNumeric(Cod_Grupo_Usuario) Then
@@ -324,11 +324,11 @@ Partial Public Class frmAcertoFinanceiroChequesRecebidos
                 End If
             End If
         End If
-        ' This is appended to every branch. AND binds tighter than OR, so an account passes if it
-        ' is in the user's own access list for Codigo_Empresa and Codigo_Filial, or if it is
-        ' flagged X_EXIBIR_TODAS_FILIAIS. Group access above is narrowed by this same individual
+        ' This is appended to every branch. An account passes if it is in the user's own access
+        ' list for Codigo_Empresa and for Codigo_Filial, or for any branch if it is flagged
+        ' X_EXIBIR_TODAS_FILIAIS. Group access above is narrowed by this same individual
         ' list.
-        Consulta += $" AND ({Prefixo}CD_CONTA_CORRENTE IN (SELECT CD_CONTA_CORRENTE FROM DBO.TBL_USUARIOS_ACESSOS_CONTA_CORRENTE WHERE CD_CODUSUARIO = {Codigo_Usuario}) AND {Prefixo}CD_EMPRESA = {Codigo_Empresa} AND {Prefixo}CD_FILIAL = {Codigo_Filial} OR X_EXIBIR_TODAS_FILIAIS = 1)"
+        Consulta += $" AND ({Prefixo}CD_CONTA_CORRENTE IN (SELECT CD_CONTA_CORRENTE FROM DBO.TBL_USUARIOS_ACESSOS_CONTA_CORRENTE WHERE CD_CODUSUARIO = {Codigo_Usuario}) AND {Prefixo}CD_EMPRESA = {Codigo_Empresa} AND ({Prefixo}CD_FILIAL = {Codigo_Filial} OR X_EXIBIR_TODAS_FILIAIS = 1))"
         Return retornarValorConsulta(Of String)(Consulta, "", False)
     End Function
 

@@ -1271,9 +1271,9 @@ Public Class frmAcertoFinanceiroContaCaixa
         If Codigo_Usuario = Nothing OrElse Busca_Count("TBL_USUARIOS_ACESSOS_CONTA_CORRENTE", $" CD_CODUSUARIO = {Codigo_Usuario} ") = 0 Then
             Consulta = $"SELECT DS_CONTA_CORRENTE FROM DBO.SEL_FINANCEIRO_CONTA_CORRENTE WHERE (X_ATIVO = 1) AND (CD_CONTA_CORRENTE = {CodigoContaCorrente}) AND (CD_FILIAL = {_codigoFilial}) AND (CD_EMPRESA = {Codigo_Empresa})"
         ElseIf _controlarContaCorrente Then
-            ' SQL AND binds before OR. The account matches either the branch and company together,
-            ' or is flagged X_EXIBIR_TODAS_FILIAIS for any branch.
-            Consulta = $"SELECT DS_CONTA_CORRENTE FROM DBO.SEL_FINANCEIRO_CONTA_CORRENTE WHERE (X_ATIVO = 1) AND (CD_CONTA_CORRENTE = {CodigoContaCorrente}) AND (CD_FILIAL = {_codigoFilial} AND CD_EMPRESA = {Codigo_Empresa} OR X_EXIBIR_TODAS_FILIAIS = 1)"
+            ' The account must belong to the company, and to the branch unless it is flagged
+            ' X_EXIBIR_TODAS_FILIAIS for any branch.
+            Consulta = $"SELECT DS_CONTA_CORRENTE FROM DBO.SEL_FINANCEIRO_CONTA_CORRENTE WHERE (X_ATIVO = 1) AND (CD_CONTA_CORRENTE = {CodigoContaCorrente}) AND (CD_FILIAL = {_codigoFilial} OR X_EXIBIR_TODAS_FILIAIS = 1) AND (CD_EMPRESA = {Codigo_Empresa})"
         ElseIf IsNumeric(Cod_Grupo_Usuario) Then
             ' Group access rows apply only when the earlier conditions failed and the group code
             ' is numeric; the last case uses the user's own access rows.

@@ -263,7 +263,7 @@ Partial Public Class frmAcertoFinanceiroTitulosTerceiros
         SQL = String.Format("SELECT DS_CONTA_CORRENTE " &
                             "FROM DBO.SEL_FINANCEIRO_CONTA_CORRENTE " &
                             "WHERE (X_ATIVO = 1) AND (CD_CONTA_CORRENTE = {0}) AND " &
-                            "(CD_FILIAL = {1} AND CD_EMPRESA = {2} OR X_EXIBIR_TODAS_FILIAIS = 1)",
+                            "(CD_FILIAL = {1} OR X_EXIBIR_TODAS_FILIAIS = 1) AND (CD_EMPRESA = {2})",
           CodigoContaCorrente, _codigoFilial, Codigo_Empresa)
       Else
         If IsNumeric(Cod_Grupo_Usuario) Then

@@ -281,13 +281,12 @@ Partial Public Class frm_Financeiro_Cheques_Recebidos
                     ' empresa, with no all-filiais exception.
                     If Variaveis.Codigo_Usuario <> 0 Then
                         If Usa_Controle_Conta_Corrente = 0 Then
-                            ' AND binds tighter than OR, so this reads (filial and empresa match)
-                            ' or X_EXIBIR_TODAS_FILIAIS = 1. An account flagged to show in all
-                            ' filiais passes whatever its filial or empresa. Moving the
-                            ' parentheses would change which accounts are accepted.
+                            ' This reads (filial match or X_EXIBIR_TODAS_FILIAIS = 1) and empresa
+                            ' match. An account flagged to show in all filiais passes whatever
+                            ' its filial, but only in the current empresa.
                             Sql = "SELECT DS_CONTA_CORRENTE FROM DBO.SEL_FINANCEIRO_CONTA_CORRENTE " & _
                                   "WHERE (X_TRANSITORIA = 1) AND (CD_CONTA_CORRENTE = " & txt_Conta_Corrente_Transferencia.Text & ") " & _
-                                  "AND (CD_FILIAL = " & Variaveis.Codigo_Filial & " AND CD_EMPRESA = " & Variaveis.Codigo_Empresa & " OR X_EXIBIR_TODAS_FILIAIS = 1)"
+                                  "AND (CD_FILIAL = " & Variaveis.Codigo_Filial & " OR X_EXIBIR_TODAS_FILIAIS = 1) AND (CD_EMPRESA = " & Variaveis.Codigo_Empresa & ")"
                         Else
                             ' With access control on, a numeric group code limits accounts to
                             ' those granted to the group; otherwise they are limited to those

@@ -439,14 +439,13 @@ Partial Public Class frm_Financeiro_Renegociacao
                 ' is not numeric.
                 If Codigo_Usuario <> 0 Then
                     If Usa_Controle_Conta_Corrente = 0 Then
-                        ' SQL binds AND before OR, so inside the last parentheses this reads as
-                        ' (branch and company) or show-in-all-branches. X_ATIVO and the account
-                        ' code still apply to both cases.
+                        ' The account must belong to the current company, and to the current
+                        ' branch unless flagged X_EXIBIR_TODAS_FILIAIS = 1.
                         Sql = "SELECT DS_CONTA_CORRENTE " &
                         "FROM DBO.SEL_FINANCEIRO_CONTA_CORRENTE " &
                         "WHERE (X_ATIVO = 1) " &
                         "AND (CD_CONTA_CORRENTE = " & txt_Conta_Corrente.Text & ") " &
-                        "AND (CD_FILIAL = " & Codigo_Filial & " AND CD_EMPRESA = " & Codigo_Empresa & " OR X_EXIBIR_TODAS_FILIAIS = 1)"
+                        "AND (CD_FILIAL = " & Codigo_Filial & " OR X_EXIBIR_TODAS_FILIAIS = 1) AND (CD_EMPRESA = " & Codigo_Empresa & ")"
 
                     ElseIf IsNumeric(Cod_Grupo_Usuario) Then
                         ' The group grant alone is not enough. The account must also be active and

@@ -82,11 +82,11 @@ Partial Public Class frm_Forma_Pagamento
                     .ActiveConnection = CnBanco
                     .CursorLocation = ADODB.CursorLocationEnum.adUseClient
                     If Codigo_Usuario <> 0 Then
-                        ' With no account access control, the filter is (branch AND company) OR
-                        ' X_EXIBIR_TODAS_FILIAIS = 1. AND binds before OR, so an active account
-                        ' flagged for all branches passes whatever the current branch and company.
+                        ' With no account access control, the filter is (branch OR
+                        ' X_EXIBIR_TODAS_FILIAIS = 1) AND company, so an active account flagged
+                        ' for all branches passes whatever the current branch, in its own company.
                         If Usa_Controle_Conta_Corrente = 0 Then
-                            StrSQL = "SELECT DS_CONTA_CORRENTE, CD_CONTA_CORRENTE FROM DBO.SEL_FINANCEIRO_CONTA_CORRENTE WHERE (X_ATIVO = 1) AND (CD_CONTA_CORRENTE = " & txt_ContaCorrente.Text & ") AND (CD_FILIAL = " & Codigo_Filial & " AND CD_EMPRESA = " & Codigo_Empresa & " OR X_EXIBIR_TODAS_FILIAIS = 1)"
+                            StrSQL = "SELECT DS_CONTA_CORRENTE, CD_CONTA_CORRENTE FROM DBO.SEL_FINANCEIRO_CONTA_CORRENTE WHERE (X_ATIVO = 1) AND (CD_CONTA_CORRENTE = " & txt_ContaCorrente.Text & ") AND (CD_FILIAL = " & Codigo_Filial & " OR X_EXIBIR_TODAS_FILIAIS = 1) AND (CD_EMPRESA = " & Codigo_Empresa & ")"
                         Else
                             ' With access control on, a numeric group code checks the group's
                             ' rights and any other value checks the user's own. Both joins also

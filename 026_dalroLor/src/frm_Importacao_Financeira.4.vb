@@ -306,15 +306,14 @@ Partial Public Class frm_Importacao_Financeira
                     ' accounts granted to the user's group or to the user are accepted.
                     If Codigo_Usuario <> 0 Then
                         If Usa_Controle_Conta_Corrente = 0 Then
-                            ' AND binds tighter than OR, so this filter reads (branch and company
-                            ' match) OR X_EXIBIR_TODAS_FILIAIS = 1. An active account flagged for
-                            ' all branches matches here for any company. The two access-controlled
-                            ' queries below test CD_EMPRESA on its own.
+                            ' An active account flagged X_EXIBIR_TODAS_FILIAIS = 1 matches here
+                            ' for any branch of the current company, as in the two
+                            ' access-controlled queries below.
                             SQL = "SELECT DS_CONTA_CORRENTE, CD_CONTA_CTB, DS_CONTA " &
                                     "FROM DBO.SEL_FINANCEIRO_CONTA_CORRENTE " &
                                     "WHERE (X_ATIVO = 1) " &
                                       "AND (CD_CONTA_CORRENTE = " & txt_Conta_Corrente.Text & ") " &
-                                      "AND (CD_FILIAL = " & Codigo_Filial & " AND CD_EMPRESA = " & Codigo_Empresa & " OR X_EXIBIR_TODAS_FILIAIS = 1)"
+                                      "AND (CD_FILIAL = " & Codigo_Filial & " OR X_EXIBIR_TODAS_FILIAIS = 1) AND (CD_EMPRESA = " & Codigo_Empresa & ")"
                         Else
                             ' A numeric Cod_Grupo_Usuario means access is checked against the
                             ' group's grants. Any other value falls back to the grants held by

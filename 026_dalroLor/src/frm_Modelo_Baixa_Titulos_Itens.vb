@@ -1063,10 +1063,9 @@ Public Class frm_Modelo_Baixa_Titulos_Itens
                     ' numeric.
                     If Codigo_Usuario <> 0 Then
                         If Usa_Controle_Conta_Corrente = 0 Then
-                            ' AND binds before OR in this condition. An account flagged
-                            ' X_EXIBIR_TODAS_FILIAIS passes regardless of its CD_FILIAL or
-                            ' CD_EMPRESA.
-                            SQL_Pesquisa = "SELECT DS_CONTA_CORRENTE, CD_CONTA_CTB, DS_CONTA FROM DBO.SEL_FINANCEIRO_CONTA_CORRENTE WHERE (X_ATIVO = 1) AND (CD_CONTA_CORRENTE = " + txt_Conta_Corrente.Text + ") AND (CD_FILIAL = " & Codigo_Filial & " AND CD_EMPRESA = " & Codigo_Empresa & " OR X_EXIBIR_TODAS_FILIAIS = 1)"
+                            ' An account flagged X_EXIBIR_TODAS_FILIAIS passes regardless of
+                            ' its CD_FILIAL, but CD_EMPRESA must still match.
+                            SQL_Pesquisa = "SELECT DS_CONTA_CORRENTE, CD_CONTA_CTB, DS_CONTA FROM DBO.SEL_FINANCEIRO_CONTA_CORRENTE WHERE (X_ATIVO = 1) AND (CD_CONTA_CORRENTE = " + txt_Conta_Corrente.Text + ") AND (CD_FILIAL = " & Codigo_Filial & " OR X_EXIBIR_TODAS_FILIAIS = 1) AND (CD_EMPRESA = " & Codigo_Empresa & ")"
                         Else
                             If IsNumeric(Cod_Grupo_Usuario) Then
                                 SQL_Pesquisa = "SELECT dbo.TBL_USUARIOS_GRUPO_ACESSOS_CONTA_CORRENTE.CD_CONTA_CORRENTE, dbo.SEL_FINANCEIRO_CONTA_CORRENTE.DS_CONTA_CORRENTE, " & _

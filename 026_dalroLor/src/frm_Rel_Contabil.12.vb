@@ -199,10 +199,9 @@ Partial Public Class frm_Rel_Contabil
 
                     If Usa_Controle_Conta_Corrente = 0 Then
 
-                        ' AND binds tighter than OR here. An account passes when it belongs to the
-                        ' current filial and empresa, or when X_EXIBIR_TODAS_FILIAIS = 1 whatever
-                        ' its filial or empresa.
-                        Consulta_Sql = "SELECT DS_CONTA_CORRENTE FROM DBO.SEL_FINANCEIRO_CONTA_CORRENTE WHERE (X_ATIVO = 1) AND (CD_CONTA_CORRENTE = " & txt_Conta_Corrente.Text & ") AND (CD_FILIAL = " & Codigo_Filial & " AND CD_EMPRESA = " & Codigo_Empresa & " OR X_EXIBIR_TODAS_FILIAIS = 1)"
+                        ' An account passes when it belongs to the current empresa and to the
+                        ' current filial, or to any filial when X_EXIBIR_TODAS_FILIAIS = 1.
+                        Consulta_Sql = "SELECT DS_CONTA_CORRENTE FROM DBO.SEL_FINANCEIRO_CONTA_CORRENTE WHERE (X_ATIVO = 1) AND (CD_CONTA_CORRENTE = " & txt_Conta_Corrente.Text & ") AND (CD_FILIAL = " & Codigo_Filial & " OR X_EXIBIR_TODAS_FILIAIS = 1) AND (CD_EMPRESA = " & Codigo_Empresa & ")"
 
                     ElseIf IsNumeric(Cod_Grupo_Usuario) Then
 

@@ -63,11 +63,10 @@ Partial Public Class frm_Rel_Financeiro
                         ' With Usa_Controle_Conta_Corrente = 0 no access list is applied, only
                         ' active, branch and company filters.
                         If Usa_Controle_Conta_Corrente = 0 Then
-                            ' AND binds tighter than OR, so this reads (branch AND company) OR
-                            ' X_EXIBIR_TODAS_FILIAIS = 1. Accounts marked for all branches pass
-                            ' from any branch or company.
+                            ' This reads (branch OR X_EXIBIR_TODAS_FILIAIS = 1) AND company.
+                            ' Accounts marked for all branches pass from any branch of the company.
                             St_Str = "SELECT DS_CONTA_CORRENTE FROM DBO.SEL_FINANCEIRO_CONTA_CORRENTE WHERE " & _
-                                                "(X_ATIVO = 1) AND (CD_CONTA_CORRENTE = " & txt_Conta_Corrente.Text & ") AND (CD_FILIAL = " & Codigo_Filial & " AND CD_EMPRESA = " & Codigo_Empresa & " OR X_EXIBIR_TODAS_FILIAIS = 1)"
+                                                "(X_ATIVO = 1) AND (CD_CONTA_CORRENTE = " & txt_Conta_Corrente.Text & ") AND (CD_FILIAL = " & Codigo_Filial & " OR X_EXIBIR_TODAS_FILIAIS = 1) AND (CD_EMPRESA = " & Codigo_Empresa & ")"
                         Else
                             ' A numeric group code makes group permissions win over the user's own
                             ' list; otherwise the list for Codigo_Usuario is used.

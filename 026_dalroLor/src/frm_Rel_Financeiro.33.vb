@@ -367,11 +367,10 @@ Partial Public Class frm_Rel_Financeiro
                     ' user's own code.
                     If Codigo_Usuario <> 0 Then
                         If Usa_Controle_Conta_Corrente = 0 Then
-                            ' In SQL AND binds tighter than OR, so this matches the code in the
-                            ' user's own branch and company, or any account flagged
-                            ' X_EXIBIR_TODAS_FILIAIS = 1 whatever its branch or company.
+                            ' This matches the code in the user's own company, in the user's own
+                            ' branch or, when flagged X_EXIBIR_TODAS_FILIAIS = 1, in any branch.
                             Texto = "SELECT DS_CONTA_CORRENTE FROM DBO.SEL_FINANCEIRO_CONTA_CORRENTE WHERE " & _
-                                    "(CD_CONTA_CORRENTE = " & txt_Conta_Corrente_Saida.Text & ") AND (CD_FILIAL = " & Codigo_Filial & " AND CD_EMPRESA = " & Codigo_Empresa & " OR X_EXIBIR_TODAS_FILIAIS = 1)"
+                                    "(CD_CONTA_CORRENTE = " & txt_Conta_Corrente_Saida.Text & ") AND (CD_FILIAL = " & Codigo_Filial & " OR X_EXIBIR_TODAS_FILIAIS = 1) AND (CD_EMPRESA = " & Codigo_Empresa & ")"
                         Else
                             If IsNumeric(Cod_Grupo_Usuario) Then
                                 Texto = "SELECT dbo.TBL_USUARIOS_GRUPO_ACESSOS_CONTA_CORRENTE.CD_CONTA_CORRENTE, dbo.TBL_FINANCEIRO_CONTA_CORRENTE.DS_CONTA_CORRENTE " & _
