@@ -67,7 +67,7 @@ Partial Public Class frm_Financeiro_Renegociacao
             ElseIf X_EmAberto.Checked = True Then
                 Ds_Pesquisa = Ds_Pesquisa &
                       " AND (DT_VENCIMENTO < CONVERT(DATETIME, '" & Format(CDate(Dt_Servidor_Login), "yyyy-MM-dd") &
-                              "', 102) OR DT_VENCIMENTO > CONVERT(DATETIME, '" & Format(CDate(Dt_Servidor_Login), "yyyy-MM-dd") & "', 102)) AND VL_SALDO > 0"
+                              "', 102) OR DT_VENCIMENTO >= CONVERT(DATETIME, '" & Format(CDate(Dt_Servidor_Login), "yyyy-MM-dd") & "', 102)) AND VL_SALDO > 0"
             ElseIf X_Baixados.Checked = True Then
                 Ds_Pesquisa = Ds_Pesquisa & " AND (VL_SALDO = 0)"
             End If

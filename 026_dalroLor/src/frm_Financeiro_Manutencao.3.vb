@@ -136,8 +136,8 @@ Partial Public Class frm_Financeiro_Manutencao
                 Comando += " AND (DT_VENCIMENTO < CONVERT(DATETIME, '" & Format(Busca_DataHora_Servidor(1), "yyyy-MM-dd") & "', 102)) AND VL_SALDO > 0"
             Else
                 If X_EmAberto.Checked Then
-                    'Em Aberto (Data de Vencimento maior ou menor à hoje)
-                    Comando += " AND (DT_VENCIMENTO < CONVERT(DATETIME, '" & Format(Busca_DataHora_Servidor(1), "yyyy-MM-dd") & "', 102) OR DT_VENCIMENTO > CONVERT(DATETIME, '" & Format(Busca_DataHora_Servidor(1), "yyyy-MM-dd") & "', 102)) AND VL_SALDO > 0"
+                    'Em Aberto (Data de Vencimento menor, igual ou maior à hoje)
+                    Comando += " AND (DT_VENCIMENTO < CONVERT(DATETIME, '" & Format(Busca_DataHora_Servidor(1), "yyyy-MM-dd") & "', 102) OR DT_VENCIMENTO >= CONVERT(DATETIME, '" & Format(Busca_DataHora_Servidor(1), "yyyy-MM-dd") & "', 102)) AND VL_SALDO > 0"
                 Else
                     If X_Baixados.Checked Then
                         ' Baixados means fully settled, identified by a zero balance.
@@ -191,9 +191,8 @@ Partial Public Class frm_Financeiro_Manutencao
 
         '' Documento
 
-        If Trim(txt_NrDocumento_Final.Text) <> "" Then
-            ' Only the final document field is checked for text, but both ends go through
-            ' Lista_Numerica. The initial field must therefore also parse as a whole number.
+        If Trim(txt_NrDocumento_Final.Text) <> "" AndAlso Trim(txt_NrDocumento_Inicial.Text) <> "" Then
+            ' Both ends go through Lista_Numerica, so each must parse as a whole number.
             Comando += " AND (NR_DOCUMENTO BETWEEN " & Lista_Numerica(txt_NrDocumento_Inicial.Text, ",") & " AND " & Lista_Numerica(txt_NrDocumento_Final.Text, ",") & ")"
         End If
 

@@ -62,7 +62,7 @@ Partial Public Class frm_Financeiro_Manutencao
                     WHERE = WHERE & " AND (DT_VENCIMENTO < CONVERT(DATETIME, '" & Format(Busca_DataHora_Servidor(1), "yyyy-MM-dd") & "', 102)) AND (VL_SALDO > 0) AND (X_BAIXADO = 0)"
                 Else
                     If X_EmAberto.Checked = True Then
-                        WHERE = WHERE & " AND (DT_VENCIMENTO < CONVERT(DATETIME, '" & Format(Busca_DataHora_Servidor(1), "yyyy-MM-dd") & "', 102) OR DT_VENCIMENTO > CONVERT(DATETIME, '" & Format(Busca_DataHora_Servidor(1), "yyyy-MM-dd") & "', 102)) AND VL_SALDO > 0 AND (X_BAIXADO = 0)"
+                        WHERE = WHERE & " AND (DT_VENCIMENTO < CONVERT(DATETIME, '" & Format(Busca_DataHora_Servidor(1), "yyyy-MM-dd") & "', 102) OR DT_VENCIMENTO >= CONVERT(DATETIME, '" & Format(Busca_DataHora_Servidor(1), "yyyy-MM-dd") & "', 102)) AND VL_SALDO > 0 AND (X_BAIXADO = 0)"
                     Else
                         If X_Baixados.Checked = True Then
                             WHERE = WHERE & " AND (X_BAIXADO = 1)"
@@ -131,9 +131,8 @@ Partial Public Class frm_Financeiro_Manutencao
                 End If
             End If
 
-            If Trim(txt_NrDocumento_Final.Text) <> "" Then
-                ' Both ends go in unquoted, so NR_DOCUMENTO is compared as a number. The initial
-                ' number must not filter to empty, or the SQL is malformed.
+            If Trim(Filtra_Lista_Codigos(txt_NrDocumento_Final.Text)) <> "" AndAlso Trim(Filtra_Lista_Codigos(txt_NrDocumento_Inicial.Text)) <> "" Then
+                ' Both ends go in unquoted, so NR_DOCUMENTO is compared as a number.
                 WHERE = WHERE & " AND (NR_DOCUMENTO BETWEEN " & Filtra_Lista_Codigos(txt_NrDocumento_Inicial.Text) & " AND " & Filtra_Lista_Codigos(txt_NrDocumento_Final.Text) & ")"
             End If
 
@@ -294,7 +293,7 @@ Partial Public Class frm_Financeiro_Manutencao
                 End If
             End If
 
-            If Trim(txt_NrDocumento_Final.Text) <> "" Then
+            If Trim(Filtra_Lista_Codigos(txt_NrDocumento_Final.Text)) <> "" AndAlso Trim(Filtra_Lista_Codigos(txt_NrDocumento_Inicial.Text)) <> "" Then
                 WHERE = WHERE & " AND (NR_DOCUMENTO BETWEEN " & Filtra_Lista_Codigos(txt_NrDocumento_Inicial.Text) & " AND " & Filtra_Lista_Codigos(txt_NrDocumento_Final.Text) & ")"
             End If
 
