@@ -80,7 +80,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
         frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tipo Data Baixa Título Arquivo Retorno."
         Application.DoEvents()
 
-        Dim Tipo_Data_Baixa_Titulo_Arquivo_Retorno As Long = Busca_Campo_Tabela(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "NR_DATA_BAIXA_TITULO_ARQUIVO_RETORNO", "SEL_FINANCEIRO_BOLETOS_CONVENIOS", "CD_CONVENIO = " & Me.txt_Convenio.Text, "", "")
+        Dim Tipo_Data_Baixa_Titulo_Arquivo_Retorno As Long = Val(Busca_Campo_Tabela(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "NR_DATA_BAIXA_TITULO_ARQUIVO_RETORNO", "SEL_FINANCEIRO_BOLETOS_CONVENIOS", "CD_CONVENIO = " & Me.txt_Convenio.Text, "", ""))
 
         frm_Principal.st_Status.Text = "Aguarde... Pesquisando Código Bacen do Convênio."
         Application.DoEvents()
@@ -229,7 +229,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
 
                             Cd_Cliente = .Fields("CD_CLIENTE").Value
 
-                            Valor_Parcela_Original = .Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value
+                            Valor_Parcela_Original = .Fields("VL_PARCELA_ORIGINAL_TITULO_AGRUPADO").Value.ToString
 
                             Valor_Saldo_Titulo = .Fields("VL_SALDO").Value
 
@@ -244,6 +244,8 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                         Else
 
                             Valor_Saldo_Titulo = ""
+
+                            Valor_Parcela_Original = ""
 
                             Cd_Lancamento = 0
 

@@ -94,7 +94,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
         frm_Principal.st_Status.Text = "Aguarde... Pesquisando Tipo Data Baixa Título Arquivo Retorno."
         Application.DoEvents()
 
-        Dim Codigo_Retorno_Banco_CR As Long = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "NR_DATA_BAIXA_TITULO_ARQUIVO_RETORNO", "SEL_FINANCEIRO_BOLETOS_CONVENIOS", "CD_CONVENIO = " & txt_Convenio.Text, "", "")
+        Dim Codigo_Retorno_Banco_CR As Long = Val(Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "NR_DATA_BAIXA_TITULO_ARQUIVO_RETORNO", "SEL_FINANCEIRO_BOLETOS_CONVENIOS", "CD_CONVENIO = " & txt_Convenio.Text, "", ""))
 
         frm_Principal.st_Status.Text = "Aguarde... Pesquisando Código Bacen do Convênio."
         Application.DoEvents()
@@ -260,7 +260,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
                             End If
 
                             Ds_Codigo_Cliente = !CD_CLIENTE
-                            Vl_Parcela_Original_Titulo_Agrupado = !VL_PARCELA_ORIGINAL_TITULO_AGRUPADO
+                            Vl_Parcela_Original_Titulo_Agrupado = !VL_PARCELA_ORIGINAL_TITULO_AGRUPADO.Value.ToString
                             Vl_Saldo_Titulo_Par = !VL_SALDO
                             Parcela_Retorno = !NR_PARCELA
 
@@ -270,6 +270,7 @@ Partial Public Class frm_Financeiro_Boletos_Arquivo_Retorno
 
                         Else
                             Vl_Saldo_Titulo_Par = ""
+                            Vl_Parcela_Original_Titulo_Agrupado = ""
                             Ds_Numero_Titulo = CInt(0)
                             Parcela_Retorno = CInt(0)
 
