@@ -44,7 +44,7 @@ Partial Public Class frm_Financeiro_Boletos_Impressao_Coletiva
                 If Format_Data(txt_DtFinal, txt_DtFinal.Text) = False Then
                     e.Cancel = True
                 Else
-                    If CDate(txt_DtFinal.Text) < CDate(txt_DtInicial.Text) Then
+                    If IsDate(txt_DtInicial.Text) AndAlso CDate(txt_DtFinal.Text) < CDate(txt_DtInicial.Text) Then
                         ' The error is only flagged here. e.Cancel is not set, so focus may still
                         ' leave the field.
                         Provider_Erro(frm_Principal.ErrorProvider, txt_DtFinal, "A Data Final deve ser Maior que a Data Inicial.", ErrorIconAlignment.MiddleLeft)

@@ -46,11 +46,10 @@ Partial Public Class frm_Financeiro_Cheques_Impressao_Coletiva
             'DATA DE EMISSAO
             If IsDate(txt_DtFinal.Text) = True Then
 
-                ' The filter is used only when the final date is valid, yet the initial date is
-                ' also read with CDate. A non-date initial value raises and goes to the Catch, so
-                ' no rows are regenerated. Dates are written year-month-day so the SQL text does
+                ' The filter is used only when the final date is valid; a blank initial date
+                ' leaves only the upper bound. Dates are written year-month-day so the SQL text does
                 ' not depend on the machine's locale.
-                Filtro = Filtro & " AND " & "(DT_EMISSAO BETWEEN " & "CONVERT(DATETIME, " & "'" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND " & "CONVERT(DATETIME, " & "'" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
+                Filtro = Filtro & " AND " & "(DT_EMISSAO " & If(IsDate(txt_DtInicial.Text), "BETWEEN " & "CONVERT(DATETIME, " & "'" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND ", "<= ") & "CONVERT(DATETIME, " & "'" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
 
             End If
 
@@ -58,9 +57,8 @@ Partial Public Class frm_Financeiro_Cheques_Impressao_Coletiva
             If IsDate(txt_DtFinal_BomPara.Text) = True Then
 
                 ' This follows the same rule as the issue dates. The good-for range is applied
-                ' only when its final date is valid, and the initial date must then also be a
-                ' date.
-                Filtro = Filtro & " AND " & "(DT_BOMPARA BETWEEN " & "CONVERT(DATETIME, " & "'" & Format(CDate(txt_DtInicial_BomPara.Text), "yyyy-MM-dd") & "', 102) AND " & "CONVERT(DATETIME, " & "'" & Format(CDate(txt_DtFinal_BomPara.Text), "yyyy-MM-dd") & "', 102))"
+                ' only when its final date is valid.
+                Filtro = Filtro & " AND " & "(DT_BOMPARA " & If(IsDate(txt_DtInicial_BomPara.Text), "BETWEEN " & "CONVERT(DATETIME, " & "'" & Format(CDate(txt_DtInicial_BomPara.Text), "yyyy-MM-dd") & "', 102) AND ", "<= ") & "CONVERT(DATETIME, " & "'" & Format(CDate(txt_DtFinal_BomPara.Text), "yyyy-MM-dd") & "', 102))"
 
             End If
 
