@@ -107,6 +107,65 @@ Public Class Financeiro_Boletos_Arquivo_Remessa_Tests
     End Sub
 
     ''' <summary>
+    ''' Sicoob CNAB 240, agreement 7 (remittance 41), with title 700/1 of 15.000.000,00 sent for write-off, its payer in
+    ''' bairro CENTRO, then title 701/1 of 10.000.000,00 whose payer has no bairro: the file holds 8 records (file and
+    ''' batch headers, P and Q of each title, batch and file trailers), the batch trailer counts 6 records, 2 titles
+    ''' and 2.500.000.000 cents, and the second payer's bairro is left blank.
+    ''' </summary>
+    <Fact>
+    Public Sub Sicoob_240_conta_os_registros_soma_acima_de_21_milhoes_e_nao_repete_o_bairro()
+        Dim Pasta = Path.Combine(Path.GetTempPath(), "i107_sicoob240_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Pasta)
+        Dim Arquivo = Path.Combine(Pasta, "remessa.txt")
+        Try
+            Dim Mostradas = Na_Filial_Salvando_Em(Arquivo, "i107_sicoob240",
+                "CREATE TABLE TBL_FINANCEIRO_BOLETOS_CONVENIOS (CD_CONVENIO INT, DS_CAMINHO_REMESSA VARCHAR(200), NR_REMESSA INT, NR_CONVENIO_LIDER VARCHAR(20)); " &
+                "INSERT INTO TBL_FINANCEIRO_BOLETOS_CONVENIOS VALUES (7, '" & Pasta & "', 41, ''); " &
+                Tela_Teste.Tabela_Relatorio("SRE_FINANCEIRO_BOLETOS_CONVENIO", "CD_CONVENIO INT, NR_CPFCNPJ_FILIAL VARCHAR(18), NR_AGENCIA INT, " &
+                    "NR_AGENCIA_DV VARCHAR(1), NR_CONTACORRENTE INT, NR_CONTACORRENTE_DV VARCHAR(1), DS_FILIAL, NR_REMESSA INT, NR_VERSAO_LAYOUT VARCHAR(3), " &
+                    "PR_MULTA_BOLETO, PR_JUROS_BOLETO, NR_DIAS_PROTESTO INT, NR_DIAS_DESCONTO_BOLETO INT, NR_CARTEIRA INT, NR_CONTRATO_CAUCAO VARCHAR(10), " &
+                    "X_GERANOSSONUMERO BOOLEAN, CD_COMANDO INT, CD_ESPECIE INT, DS_ACEITE VARCHAR(1), X_BANCO_EMITE_BOLETO BOOLEAN") &
+                "INSERT INTO SRE_FINANCEIRO_BOLETOS_CONVENIO VALUES (7, '12.345.678/0001-90', 3069, '1', 12345, '6', 'FILIAL UM', 41, '081', " &
+                    "0, 0, 0, 0, 1, NULL, FALSE, 1, 2, 'N', TRUE); " &
+                Tela_Teste.Tabela_Relatorio("SRE_TMP_FINANCEIRO_BOLETOS_REMESSA", "CD_USUARIO INT, CD_LANCAMENTO INT, NR_PARCELA INT, NR_DOCUMENTO INT, " &
+                    "PR_MULTA_BOLETO_ENTIDADE, PR_MULTA_BOLETO, PR_JUROS_BOLETO_ENTIDADE, NR_DIAS_PROTESTO_ENTIDADE, X_NEGATIVADO BOOLEAN, NR_DIAS_NEGATIVAR, " &
+                    "NR_DIAS_DESCONTO_BOLETO, X_GERAR_OCORRENCIA_BAIXA BOOLEAN, X_GERAR_OCORRENCIA_ALTERACAO_VENCIMENTO BOOLEAN, CD_COMANDO_BAIXA INT, " &
+                    "CD_COMANDO_ALTERACAO_VENCIMENTO INT, CD_COMANDO INT, VL_PARCELA, VL_SALDO, DS_ACEITE, DT_EMISSAO, DT_VENCIMENTO, X_MOSTRAR_VALOR_MULTA BOOLEAN, " &
+                    "NR_DIAS_COBRAR_MULTA_APOS_VENCIMENTO, PR_DESC_BOLETO, PR_DESC_BOLETO_CONTA_CORRENTE, DS_PROTESTAR, NR_CPFCNPJ_CLIENTE VARCHAR(18), DS_ENTIDADE, " &
+                    "DS_ENDERECO_COBRANCA, DS_BAIRRO_COBRANCA, DS_CIDADE_COBRANCA, NR_CEP_COBRANCA VARCHAR(9), DS_UF_COBRANCA, DS_ENDERECO, NR_NUMERO VARCHAR(10), " &
+                    "DS_LETRA, DS_COMPLEMENTO, DS_BAIRRO, NR_CEP VARCHAR(9), DS_CIDADE, DS_UF, CD_AVALISTA INT, NR_DIAS_NAO_RECEBER INT") &
+                "INSERT INTO SRE_TMP_FINANCEIRO_BOLETOS_REMESSA VALUES " &
+                    "(1, 700, 1, 700, 0, 0, 0, 0, NULL, NULL, 0, TRUE, FALSE, 2, 6, 1, 15000000, 15000000, 'N', '2025-03-01', '2025-04-01', FALSE, 0, 0, 0, 'N', " &
+                    "'123.456.789-01', 'CLIENTE UM', NULL, NULL, NULL, NULL, NULL, 'RUA A', '10', NULL, NULL, 'CENTRO', '01310-100', 'SAO PAULO', 'SP', NULL, NULL), " &
+                    "(1, 701, 1, 701, 0, 0, 0, 0, NULL, NULL, 0, FALSE, FALSE, 2, 6, 1, 10000000, 10000000, 'N', '2025-03-01', '2025-04-01', FALSE, 0, 0, 0, 'N', " &
+                    "'987.654.321-00', 'CLIENTE DOIS', NULL, NULL, NULL, NULL, NULL, 'RUA B', '20', NULL, NULL, NULL, '01310-200', 'SAO PAULO', 'SP', NULL, NULL)",
+                Sub()
+                    ' The server's date is read on the program's connection entry, whose search path is public ("GETDATE ()" passes
+                    ' the translation of GETDATE() as it is).
+                    ConexaoBd.CnBanco.Execute("CREATE OR REPLACE FUNCTION public.GETDATE () RETURNS TIMESTAMP LANGUAGE SQL AS 'SELECT LOCALTIMESTAMP'")
+                    Try
+                        Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-BR")
+                        Using Tela = Tela_Teste.Desenhada(Of frm_Financeiro_Boletos_Arquivo_Remessa)()
+                            Tela_Teste.Achar(Of TextBox)(Tela, "txt_Convenio").Text = "7"
+                            Tela_Teste.Definir(Tela, "Cd_Convenio", "7")
+                            Tela_Teste.Chamar(Tela, "GerarArquivoSicoob240")
+                        End Using
+                    Finally
+                        ConexaoBd.CnBanco.Execute("DROP FUNCTION IF EXISTS public.GETDATE ()")
+                    End Try
+                End Sub)
+            Dim Linhas = File.ReadAllLines(Arquivo)
+            Assert.Equal({"Arquivo Gerado com Sucesso!"}, Mostradas.ToArray())
+            Assert.Equal(8, Linhas.Length)
+            Assert.Equal(Space(15), Linhas(5).Substring(113, 15))
+            Assert.Equal("000006" & "000002" & "00000002500000000", Linhas(6).Substring(17, 29))
+            Assert.Equal("000001" & "000008", Linhas(7).Substring(17, 12))
+        Finally
+            Directory.Delete(Pasta, True)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Tela_Teste.Na_Filial, but the save dialog the routine opens is answered with Arquivo (its Save button is
     ''' clicked); every message box is read and closed. Gives the texts of the boxes shown.
     ''' </summary>
