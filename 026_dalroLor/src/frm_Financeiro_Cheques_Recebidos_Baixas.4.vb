@@ -110,7 +110,7 @@ Partial Public Class frm_Financeiro_Cheques_Recebidos_Baixas
                                         & " AND CD_USUARIO = " & CStr(Variaveis.Codigo_Usuario))
             Next
 
-            If Busca_Count("TMP_FINANCEIRO_CHEQUES_RECEBIDOS_BAIXAR", "X_BAIXAR = 1") > 0 Then
+            If Busca_Count("TMP_FINANCEIRO_CHEQUES_RECEBIDOS_BAIXAR", "X_BAIXAR = 1 AND CD_USUARIO = " & CStr(Variaveis.Codigo_Usuario)) > 0 Then
                 Dim Cnt_Msg As String = String.Empty
                 If Not X_Somente_Transferir Then
                     Cnt_Msg = "Confirma Baixar os Cheques?"
@@ -236,9 +236,7 @@ Partial Public Class frm_Financeiro_Cheques_Recebidos_Baixas
                                 .MoveNext()
                             Loop
 
-                            If ADODB_CHQ_BAIXADOS_MOV.State = 1 Then
-                                ADODB_CHQ_BAIXADOS_MOV.Close()
-                            End If
+                            Fechar_Recordset(ADODB_CHQ_BAIXADOS_MOV)
 
                             Gera_Transferencia()
 
