@@ -987,8 +987,11 @@ Partial Public Class frm_Financeiro_DDA_Arquivo_Remessa
                                 End If
 
                                 'GERAR NOTIFICAÇÂO 'É ITAÚ
+                                ' Bank 104 also builds the tax attachments of forms 17, 18 and 35
+                                ' here, since its own segment N below is made from them.
                                 If NrBanco = CODIGO_BANCO_ITAU AndAlso (formaPagamento = "16" OrElse formaPagamento = "17" _
-                                    OrElse formaPagamento = "18" OrElse formaPagamento = "35") Then
+                                    OrElse formaPagamento = "18" OrElse formaPagamento = "35") _
+                                    OrElse NrBanco = 104 AndAlso (formaPagamento = "17" OrElse formaPagamento = "18" OrElse formaPagamento = "35") Then
 
                                     SegmentoN.Controle = controleDevedor
                                     SegmentoN.Controle.Registro = 3
