@@ -162,7 +162,6 @@ Partial Public Class frm_Financeiro_Boletos_Impressao_Coletiva
 
             Catch Ex As Exception
                 Call Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
-                Call Loading_Fim(False)
                 Return
             End Try
 

@@ -122,7 +122,6 @@ Partial Public Class frm_Financeiro_Cheques_Impressao_Coletiva
             Sql = String.Empty
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
-            Loading_Fim(False)
             frm_Principal.st_Status.Text = "Pronto."
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try

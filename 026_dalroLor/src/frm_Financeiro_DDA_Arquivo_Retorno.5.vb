@@ -338,8 +338,6 @@ PROXIMA_LINHA:
 ' Reached only when some supplier has no ledger account.
 LABEL_01:
         Catch ex As Exception
-            Call Loading_Fim(False)
-
             Call Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name,
                              Me.Name,
                              Nothing)
