@@ -317,11 +317,10 @@ Partial Public Class frm_Financeiro_Manutencao
                         dgv_Pesquisa.Columns("NR_PARCELA").Visible = True
                         dgv_Pesquisa.Columns("_VL_TITULO").Visible = False
                     Else
-                        ' GROUP BY folds a title's parcels into one row. A title whose parcels
-                        ' differ in any grouped column, X_ATUALIZAR included, shows once for each
-                        ' distinct combination. CD_USUARIO is grouped but not selected, since the
-                        ' WHERE already fixes it to one value.
-                        _sqlstr = "SELECT CD_LANCAMENTO, CD_ENTIDADE, DS_ENTIDADE, DT_EMISSAO, NR_DOCUMENTO, X_ATUALIZAR, VL_TITULO FROM DBO.TMP_FINANCEIRO_MANUTENCAO WHERE (" & _Filtro_Campos & ") GROUP BY CD_LANCAMENTO, CD_USUARIO, CD_ENTIDADE, DS_ENTIDADE, DT_EMISSAO, NR_DOCUMENTO, X_ATUALIZAR, VL_TITULO ORDER BY CD_LANCAMENTO DESC"
+                        ' GROUP BY folds a title's parcels into one row. X_ATUALIZAR is aggregated,
+                        ' so a title shows ticked when any of its parcels is ticked. CD_USUARIO is
+                        ' grouped but not selected, since the WHERE already fixes it to one value.
+                        _sqlstr = "SELECT CD_LANCAMENTO, CD_ENTIDADE, DS_ENTIDADE, DT_EMISSAO, NR_DOCUMENTO, CAST(MAX(CAST(X_ATUALIZAR AS INT)) AS BIT) AS X_ATUALIZAR, VL_TITULO FROM DBO.TMP_FINANCEIRO_MANUTENCAO WHERE (" & _Filtro_Campos & ") GROUP BY CD_LANCAMENTO, CD_USUARIO, CD_ENTIDADE, DS_ENTIDADE, DT_EMISSAO, NR_DOCUMENTO, VL_TITULO ORDER BY CD_LANCAMENTO DESC"
 
                         dgv_Pesquisa.Columns("VL_PARCELA").Visible = False
                         dgv_Pesquisa.Columns("VL_SALDO").Visible = False
