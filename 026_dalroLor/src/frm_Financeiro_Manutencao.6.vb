@@ -12,6 +12,7 @@ Partial Public Class frm_Financeiro_Manutencao
     Private Sub AtualizarBaixasCPCR()
 #Disable Warning BC42105 ' A função não retorna um valor em todos os caminhos do código
 #Disable Warning BC42105 ' A função não retorna um valor em todos os caminhos do código
+        Dim emTransacao As Boolean = False
         Try
 
             ' Commits a checkbox still being edited, so its value counts in X_ATUALIZAR below.
@@ -40,15 +41,20 @@ Partial Public Class frm_Financeiro_Manutencao
 
                 For aux = 0 To qtdRegistros - 1
 
-                    ' The statements for each row run one after another. If one fails, the Catch
-                    ' stops the loop, earlier rows keep the new date and the list is not reloaded.
+                    ' The statements for each row run in one transaction. If one fails, that row is
+                    ' rolled back, the Catch stops the loop, earlier rows keep the new date and the
+                    ' list is not reloaded.
                     If dgv_Pesquisa.Rows(aux).Cells("X_ATUALIZAR").Value = True Then
+                        ConexaoBd.CnBanco.BeginTrans()
+                        emTransacao = True
                         ' Atualização da Baixa do Recebimento
                         Call ConexaoBd.CnBanco.Execute(String.Format("UPDATE TBL_FINANCEIRO_TITULOS_ARECEBER_BAIXAS SET DT_PAGAMENTO = CONVERT(DATETIME, '{0}',102) , CD_USUARIOAT = {1} WHERE CD_LANCAMENTO = {2} AND CD_ID = {3}", Format(CDate(txt_Para.Text), "yyyy/MM/dd"), Codigo_Usuario, dgv_Pesquisa.Rows(aux).Cells("CD_LANCAMENTO").Value, dgv_Pesquisa.Rows(aux).Cells("_CD_ITEM").Value))
                         ' Atualiza os Lançamentos Contábeis
                         Call ConexaoBd.CnBanco.Execute(String.Format("UPDATE TBL_CONTABIL_LANCAMENTOS_CTB SET DT_LANCAMENTO = CONVERT(DATETIME, '{0}',102), CD_USUARIOAT = {1} WHERE CD_LANCAMENTO = {2} AND (CD_ORIGEM = 6 OR CD_ORIGEM = 9)", Format(CDate(txt_Para.Text), "yyyy/MM/dd"), Codigo_Usuario, dgv_Pesquisa.Rows(aux).Cells("CD_LANCAMENTO").Value))
                         ' Atualiza os Lançamentos de Centro de Resultado
-                        Call ExecutarComCompetencia(String.Format("UPDATE TBL_CUSTOS_DESDOBRADOS SET DT_LANCAMENTO = CONVERT(DATETIME, '{0}',102), DT_COMPETENCIA = ?, CD_USUARIOAT = {1} WHERE CD_LANCAMENTO = {2} AND CD_ORIGEM = 11", Format(CDate(txt_Para.Text), "yyyy/MM/dd"), Codigo_Usuario, dgv_Pesquisa.Rows(aux).Cells("CD_LANCAMENTO").Value), txt_Para.Text.Substring(3, 7))
+                        Call ExecutarComCompetencia(String.Format("UPDATE TBL_CUSTOS_DESDOBRADOS SET DT_LANCAMENTO = CONVERT(DATETIME, '{0}',102), DT_COMPETENCIA = ?, CD_USUARIOAT = {1} WHERE CD_LANCAMENTO = {2} AND CD_ORIGEM = 11", Format(CDate(txt_Para.Text), "yyyy/MM/dd"), Codigo_Usuario, dgv_Pesquisa.Rows(aux).Cells("CD_LANCAMENTO").Value), Format(dt_Shadow, "MM/yyyy"))
+                        ConexaoBd.CnBanco.CommitTrans()
+                        emTransacao = False
 
                         ' _DT_PAGAMENTO still holds the old date because the grid is only reloaded
                         ' after the loop, so the log gets the previous value. The key logged is
@@ -69,12 +75,16 @@ Partial Public Class frm_Financeiro_Manutencao
                 For aux = 0 To qtdRegistros - 1
 
                     If dgv_Pesquisa.Rows(aux).Cells("X_ATUALIZAR").Value = True Then
+                        ConexaoBd.CnBanco.BeginTrans()
+                        emTransacao = True
                         ' Atualiza a Baixa
                         Call ConexaoBd.CnBanco.Execute(String.Format("UPDATE TBL_FINANCEIRO_TITULOS_APAGAR_BAIXAS SET DT_PAGAMENTO = CONVERT(DATETIME, '{0}',102), CD_USUARIOAT = {1} WHERE CD_LANCAMENTO = {2} AND CD_ID = {3}", Format(CDate(txt_Para.Text), "yyyy/MM/dd"), Codigo_Usuario, dgv_Pesquisa.Rows(aux).Cells("CD_LANCAMENTO").Value, dgv_Pesquisa.Rows(aux).Cells("_CD_ITEM").Value))
                         ' Atualiza os Lançamentos Contábeis
                         Call ConexaoBd.CnBanco.Execute(String.Format("UPDATE TBL_CONTABIL_LANCAMENTOS_CTB SET DT_LANCAMENTO = CONVERT(DATETIME, '{0}',102), CD_USUARIOAT = {1} WHERE CD_LANCAMENTO = {2} AND CD_ORIGEM = 5", Format(CDate(txt_Para.Text), "yyyy/MM/dd"), Codigo_Usuario, dgv_Pesquisa.Rows(aux).Cells("CD_LANCAMENTO").Value))
                         ' Atualiza os Lançamentos de Centro de Resultado
-                        Call ExecutarComCompetencia(String.Format("UPDATE TBL_CUSTOS_DESDOBRADOS SET DT_LANCAMENTO = CONVERT(DATETIME, '{0}',102), DT_COMPETENCIA = ?, CD_USUARIOAT = {1} WHERE CD_LANCAMENTO = {2} AND CD_ORIGEM = 10", Format(CDate(txt_Para.Text), "yyyy/MM/dd"), Codigo_Usuario, dgv_Pesquisa.Rows(aux).Cells("CD_LANCAMENTO").Value), txt_Para.Text.Substring(3, 7))
+                        Call ExecutarComCompetencia(String.Format("UPDATE TBL_CUSTOS_DESDOBRADOS SET DT_LANCAMENTO = CONVERT(DATETIME, '{0}',102), DT_COMPETENCIA = ?, CD_USUARIOAT = {1} WHERE CD_LANCAMENTO = {2} AND CD_ORIGEM = 10", Format(CDate(txt_Para.Text), "yyyy/MM/dd"), Codigo_Usuario, dgv_Pesquisa.Rows(aux).Cells("CD_LANCAMENTO").Value), Format(dt_Shadow, "MM/yyyy"))
+                        ConexaoBd.CnBanco.CommitTrans()
+                        emTransacao = False
 
                         Call GravarLogAlteracao(dgv_Pesquisa.Rows(aux).Cells("_CD_ITEM").Value, "TBL_FINANCEIRO_TITULOS_APAGAR_BAIXAS", dgv_Pesquisa.Rows(aux).Cells("_DT_PAGAMENTO").Value, txt_Para.Text)
 
@@ -87,6 +97,10 @@ Partial Public Class frm_Financeiro_Manutencao
             End If
 
         Catch EX As Exception
+            If emTransacao Then
+                ConexaoBd.CnBanco.RollbackTrans()
+                emTransacao = False
+            End If
             Call Trata_Erros(EX.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
 #Enable Warning BC42105 ' A função não retorna um valor em todos os caminhos do código
@@ -95,8 +109,7 @@ Partial Public Class frm_Financeiro_Manutencao
 
     ''' <summary>
     ''' The competence is bound to the single positional ? in sql, so the statement must contain
-    ''' exactly one. Substring(3, 7) expects dd/MM/yyyy; "15/03/2024" gives "03/2024", and shorter
-    ''' text raises.
+    ''' exactly one. The callers pass the new date as MM/yyyy, e.g. "03/2024".
     ''' </summary>
     Private Sub ExecutarComCompetencia(ByVal sql As String, ByVal competencia As String)
         Dim cmd As New ADODB.Command
