@@ -117,6 +117,7 @@ Partial Public Class frm_Financeiro_Manutencao
 
                             If Not IsNumeric(txt_Moeda.Text) Then
                                 MsgBox("Código da Moeda deve ser Informado!", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                                .Close() : rst_Temp = Nothing
                                 Exit Sub
                             End If
 
@@ -149,11 +150,15 @@ Partial Public Class frm_Financeiro_Manutencao
                                     If CDbl(.Fields("VL_COTACAO").Value) <= 0 Then
                                         MsgBox("Valor da Última Cotação é Menor ou Igual a Zero!" & vbNewLine &
                                                "Atualização não pode ser Realizada", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                                        .Close() : rst_Temp_X = Nothing
+                                        rst_Temp.Close() : rst_Temp = Nothing
                                         Exit Sub
                                     Else
                                         If MsgBox("Confirma Atualizar o Valor da Cotação do Título a Pagar?" & vbNewLine &
                                                   "Data Última Cotação: " & Format(CDate(.Fields("DT_COTACAO").Value), "dd/MM/yyyy") & vbNewLine &
                                                   "Valor Última Cotação: " & Format(CDbl(.Fields("VL_COTACAO").Value), "#,####0.0000"), MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.No Then
+                                            .Close() : rst_Temp_X = Nothing
+                                            rst_Temp.Close() : rst_Temp = Nothing
                                             Exit Sub
                                         End If
                                     End If
@@ -248,6 +253,7 @@ Partial Public Class frm_Financeiro_Manutencao
                                         ' UPDATE has run.
                                         If Busca_Count("TBL_FINANCEIRO_FORMAS_PAGAMENTO", "CD_FORMA_PAGAMENTO = " & Cd_Para) <= 0 Then
                                             MsgBox("Nenhum Forma de Pagamento Localizada com o Código Informado para Atualização.", MsgBoxStyle.Critical, My.Application.Info.Title)
+                                            .Close() : rst_Temp = Nothing
                                             Exit Sub
                                         End If
 
@@ -256,12 +262,14 @@ Partial Public Class frm_Financeiro_Manutencao
                                         ' code reaches the clearing logic below.
                                         If IsNumeric(txt_Para.Text) AndAlso Busca_Count("TBL_FINANCEIRO_CARTEIRA", "CD_CARTEIRA = " & Cd_Para) <= 0 Then
                                             MsgBox("Nenhum Carteira Localizada com o Código Informado para Atualização.", MsgBoxStyle.Critical, My.Application.Info.Title)
+                                            .Close() : rst_Temp = Nothing
                                             Exit Sub
                                         End If
 
                                     Case "PORTADOR"
                                         If Busca_Count("TBL_FINANCEIRO_PORTADOR", "CD_PORTADOR = " & Cd_Para) <= 0 Then
                                             MsgBox("Nenhum Portador Localizado com o Código Informado para Atualização.", MsgBoxStyle.Critical, My.Application.Info.Title)
+                                            .Close() : rst_Temp = Nothing
                                             Exit Sub
                                         End If
 
@@ -279,6 +287,7 @@ Partial Public Class frm_Financeiro_Manutencao
                                     ' cleared.
                                     If cmb_Campos.Text = "CARTEIRA DA PARCELA" AndAlso txt_Para.Text = "" Then
                                         MsgBox("O código da carteira não pode ser vazio!", MsgBoxStyle.Critical, My.Application.Info.Title)
+                                        .Close() : rst_Temp = Nothing
                                         Exit Sub
                                     Else
                                         CnBanco.Execute("UPDATE DBO." & Tabela & " SET " & Campo_D & " = " & Cd_Para & ", CD_USUARIOAT = " & Codigo_Usuario & " WHERE CD_LANCAMENTO = " & .Fields("CD_LANCAMENTO").Value)
