@@ -184,16 +184,22 @@ Partial Public Class frm_Financeiro_Manutencao
                                 Case Is = "FORMA DE PAGAMENTO"
                                     If Busca_Count("TBL_FINANCEIRO_FORMAS_PAGAMENTO", "CD_FORMA_PAGAMENTO = " & Valor_Para) <= 0 Then
                                         MsgBox("Nenhum Forma de Pagamento Localizada com o Código Informado para Atualização.", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, My.Application.Info.Title)
+                                        Rst.Close()
+                                        Rst = Nothing
                                         Exit Sub
                                     End If
                                 Case Is = "CARTEIRA DA PARCELA"
                                     If Busca_Count("TBL_FINANCEIRO_CARTEIRA", "CD_CARTEIRA = " & Valor_Para) <= 0 Then
                                         MsgBox("Nenhum Carteira Localizada com o Código Informado para Atualização.", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, My.Application.Info.Title)
+                                        Rst.Close()
+                                        Rst = Nothing
                                         Exit Sub
                                     End If
                                 Case Is = "PORTADOR"
                                     If Busca_Count("TBL_FINANCEIRO_PORTADOR", "CD_PORTADOR = " & Valor_Para) <= 0 Then
                                         MsgBox("Nenhum Portador Localizado com o Código Informado para Atualização.", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, My.Application.Info.Title)
+                                        Rst.Close()
+                                        Rst = Nothing
                                         Exit Sub
                                     End If
 
