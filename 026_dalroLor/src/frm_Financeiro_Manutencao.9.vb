@@ -247,6 +247,11 @@ Partial Public Class frm_Financeiro_Manutencao
                                 Exit Sub
                             End If
 
+                            If Not Format_Data(Me.txt_Para, Me.txt_Para.Text) Then
+                                e.Cancel = True
+                                Exit Sub
+                            End If
+
                             For i = 0 To dgv_Pesquisa.RowCount - 1
                                 Dim linha As DataGridViewRow = dgv_Pesquisa.Rows(i)
                                 ' Date.Parse reads whatever text Format_Data leaves in txt_Para,
@@ -254,7 +259,7 @@ Partial Public Class frm_Financeiro_Manutencao
                                 Call Format_Data(Me.txt_Para, Me.txt_Para.Text)
                                 Dim novaDataPagamento As Date = Date.Parse(Me.txt_Para.Text)
                                 ' Only rows marked in X_ATUALIZAR are checked against their
-                                ' DT_EMISSAO. This is a warning only: e.Cancel is never set here,
+                                ' DT_EMISSAO. This is a warning only: e.Cancel is not set by this check,
                                 ' so focus can still leave the field. Exit Select stops at the
                                 ' first offending row, so only that row is selected and flagged.
                                 If (linha.Cells("X_ATUALIZAR").Value AndAlso novaDataPagamento < Date.Parse(linha.Cells("DT_EMISSAO").Value)) Then
