@@ -371,6 +371,7 @@ CONTR_BOTOES_02:
     Private Sub Localizar()
         Try
             If Codigo_Pesquisado = 0 Then Exit Sub
+            If lbl_Cod.Text <> CStr(Codigo_Pesquisado) Then ReDim Vetor_Dados_Anterior(0)
 
             Call Type_Cast(Me)
 
