@@ -681,7 +681,7 @@ Public Class frm_Financeiro_Moedas_Cotacao
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
 
-                Sql = "SELECT * FROM DBO.TBL_FINANCEIRO_MOEDAS_COTACAO WHERE (CD_MOEDA = " & Val(Me.ed_Moeda.Text) & ")"
+                Sql = "SELECT * FROM DBO.TBL_FINANCEIRO_MOEDAS_COTACAO WHERE (CD_MOEDA = " & Val(Me.ed_Moeda.Text) & ") ORDER BY CD_ITEM"
 
                 Procedures.Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, TbTemp, Sql)
                 Sql = String.Empty
@@ -811,11 +811,12 @@ Public Class frm_Financeiro_Moedas_Cotacao
     End Sub
     Private Sub frm_Financeiro_Moedas_Cotacao_Shown(sender As Object, e As System.EventArgs) Handles MyBase.Shown
         Try
-            ' When opened from another form with an item, that item is loaded and the header and
-            ' grid setup below is skipped.
+            ' When opened from another form with an item, the header is filled, that item is
+            ' loaded and the setup below is skipped.
             Select Case frm_Nome
                 Case "CHAMOU_CADASTRO"
                     If Codigo_Pesquisado > 0 Then
+                        Carrega_Dados_Cabecalho()
                         Localizar()
                         Exit Sub
                     End If
@@ -1098,6 +1099,9 @@ Public Class frm_Financeiro_Moedas_Cotacao
             Codigo_Pesquisado = Me.dgv_Detalhamento.CurrentRow.Cells("CD_ITEM").Value
             ' Stored so the grid can reselect this row after it reloads.
             Linha_Atual = dgv_Detalhamento.CurrentRow.Index
+            ' The chosen quote starts its own baseline, so it is not compared with the one shown
+            ' before it.
+            ReDim Vetor_Dados_Anterior(0)
             Call Localizar()
 
         Catch Ex As Exception
