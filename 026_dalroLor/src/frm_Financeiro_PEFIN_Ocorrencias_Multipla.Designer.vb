@@ -613,7 +613,7 @@ Partial Class frm_Financeiro_PEFIN_Ocorrencias_Multipla
         Me.dgv_Titulos.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
         Me.dgv_Titulos.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.dgv_Titulos.Size = New System.Drawing.Size(1369, 414)
-        Me.dgv_Titulos.SummaryColumns = New String() {"VL_RECEBIDO", "VL_SALDO", "VL_JUROS_MENSAL"}
+        Me.dgv_Titulos.SummaryColumns = New String() {"VL_SALDO", "VL_JUROS", "VL_MULTA", "VL_SALDO_TOTAL"}
         Me.dgv_Titulos.SummaryRowBackColor = System.Drawing.Color.Silver
         Me.dgv_Titulos.SummaryRowSpace = 5
         Me.dgv_Titulos.SummaryRowVisible = True
