@@ -366,6 +366,13 @@ Public Class frm_Financeiro_PEFIN_Ocorrencias_Multipla
 
             Call Loading_Inicia(False)
 
+            Dim X_Transacao_Aberta As Boolean = False
+
+            Try
+
+            CnBanco.BeginTrans()
+            X_Transacao_Aberta = True
+
             For I = 0 To dgv_Titulos.RowCount - 1
 
                 frm_Principal.st_Status.Text = "Aguarde... Iniciando Gravação - PEFIN."
@@ -461,6 +468,17 @@ Public Class frm_Financeiro_PEFIN_Ocorrencias_Multipla
                 End With
 
             Next
+
+            CnBanco.CommitTrans()
+            X_Transacao_Aberta = False
+
+            Finally
+
+                If X_Transacao_Aberta = True Then CnBanco.RollbackTrans()
+
+                Call Fechar_Recordset(rsOcorrencia)
+
+            End Try
 
             Call Loading_Fim(False)
 
