@@ -105,6 +105,8 @@ Public Class frm_Financeiro_Pagamento_Maior
     ''' </summary>
     Private Function Gerar_Adiantamento() As Boolean
 
+        Dim Ado_Aux As New ADODB.Recordset
+
         Try
 
             ' Runs first, so a blank or non-numeric value is already 0 when the "<= 0" test flags
@@ -157,7 +159,6 @@ Public Class frm_Financeiro_Pagamento_Maior
 
             Call Loading_Inicia(False)
 
-            Dim Ado_Aux As New ADODB.Recordset
             Dim ST_SQL As String = ""
 
             With Ado_Aux
@@ -226,6 +227,9 @@ Public Class frm_Financeiro_Pagamento_Maior
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Gerar_Adiantamento = False
+        Finally
+            If Ado_Aux.State = ADODB.ObjectStateEnum.adStateOpen AndAlso Ado_Aux.EditMode <> ADODB.EditModeEnum.adEditNone Then Ado_Aux.CancelUpdate()
+            Fechar_Recordset(Ado_Aux)
         End Try
 
     End Function
@@ -236,6 +240,8 @@ Public Class frm_Financeiro_Pagamento_Maior
     ''' not numeric. The return value follows the same rules as Gerar_Adiantamento.
     ''' </summary>
     Private Function Gerar_Caixa_Troco() As Boolean
+
+        Dim Ado_Aux As New ADODB.Recordset
 
         Try
 
@@ -269,7 +275,6 @@ Public Class frm_Financeiro_Pagamento_Maior
 
             Call Loading_Inicia(False)
 
-            Dim Ado_Aux As New ADODB.Recordset
             Dim ST_SQL As String = ""
 
             With Ado_Aux
@@ -344,6 +349,9 @@ Public Class frm_Financeiro_Pagamento_Maior
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
             Gerar_Caixa_Troco = False
+        Finally
+            If Ado_Aux.State = ADODB.ObjectStateEnum.adStateOpen AndAlso Ado_Aux.EditMode <> ADODB.EditModeEnum.adEditNone Then Ado_Aux.CancelUpdate()
+            Fechar_Recordset(Ado_Aux)
         End Try
 
     End Function
@@ -704,9 +712,9 @@ Public Class frm_Financeiro_Pagamento_Maior
 
         Try
 
-            If txt_Conta_Corrente.Text = "" Then
-                Call Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Corrente, "O Código da Conta Corrente é Obrigatório.", ErrorIconAlignment.MiddleLeft)
-                txt_Conta_Contabil.Text = ""
+            If txt_Conta_Contabil.Text = "" Then
+                lbl_Conta_Contabil.Text = ""
+                Call Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Contabil, "", ErrorIconAlignment.MiddleLeft)
                 Exit Sub
             End If
 
