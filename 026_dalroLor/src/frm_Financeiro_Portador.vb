@@ -101,8 +101,7 @@ Public Class frm_Financeiro_Portador
                         btn_Novo.Enabled = False
                         btn_Editar.Enabled = False
                         btn_Cancelar.Enabled = True
-                        ' Proposes the next code. Gravar asks again only if the field no longer
-                        ' holds a number.
+                        ' Proposes the next code. Gravar asks again when it saves a new record.
                         txt_Codigo.Text = Busca_MaxItem("CD_PORTADOR", "TBL_FINANCEIRO_PORTADOR", "")
                         frm_Principal.ErrorProvider.Clear()
                     Case 3 'EDITAR
@@ -245,7 +244,7 @@ Public Class frm_Financeiro_Portador
             frm_Principal.st_Status.Text = "Aguarde... Validando Campos Obrigatórios."
             Application.DoEvents()
 
-            If Not IsNumeric(txt_Codigo.Text) Then txt_Codigo.Text = Busca_MaxItem("CD_PORTADOR", "TBL_FINANCEIRO_PORTADOR", "")
+            If IsNumeric(lbl_Cod.Text) Then txt_Codigo.Text = lbl_Cod.Text Else txt_Codigo.Text = Busca_MaxItem("CD_PORTADOR", "TBL_FINANCEIRO_PORTADOR", "")
 
             ' Both checks only set error icons. Verifica_ErrorProvider then decides, so errors
             ' left by the field Validating handlers also block the save.
@@ -276,9 +275,9 @@ Public Class frm_Financeiro_Portador
 
                 Dim Count As Long = Busca_Count("TBL_FINANCEIRO_PORTADOR", "CD_PORTADOR = " & txt_Codigo.Text)
 
-                ' Decided by the code in txt_Codigo, not by whether a record was loaded.
+                ' Inserts when no saved record is loaded or the code is missing from the table.
                 ' CD_USUARIO is written only on insert, so the creator is kept on later saves.
-                If Count <= 0 Then
+                If Count <= 0 Or Not IsNumeric(lbl_Cod.Text) Then
                     Call .AddNew()
                     .Fields("CD_USUARIO").Value = Codigo_Usuario
                 End If
@@ -309,6 +308,7 @@ Public Class frm_Financeiro_Portador
         Try
             ' Codigo_Pesquisado is shared with the search screens, and 0 means nothing was chosen.
             If Codigo_Pesquisado = 0 Then Exit Sub
+            If Val(Codigo_Pesquisado) <> Val(lbl_Cod.Text) Then ReDim Vetor_Dados_Anterior(0)
             Call Type_Cast(Me)
 
             frm_Principal.st_Status.Text = "Aguarde... Buscando Registro."
