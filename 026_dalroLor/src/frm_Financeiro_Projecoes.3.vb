@@ -144,6 +144,7 @@ Partial Public Class frm_Financeiro_Projecoes
     ''' values are kept from the source.
     ''' </summary>
     Private Sub Copiar_Registro()
+        Dim TbProjecoes_Parc As Recordset = Nothing
         Try
             If Not IsNumeric(lbl_Cod.Text) Then MsgBox("Nenhum Registro Carregado.", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, My.Application.Info.Title) : Exit Sub
             If MsgBox("Confirma Copiar Registro Atual?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.No Then Exit Sub
@@ -156,7 +157,6 @@ Partial Public Class frm_Financeiro_Projecoes
             ' new key. Localizar then loads the copy through this same variable.
             Codigo_Pesquisado = Busca_Identity("TBL_FINANCEIRO_PROJECOES")
 
-            Dim TbProjecoes_Parc As Recordset
             Dim Sql As String
             TbProjecoes_Parc = New Recordset
             TbProjecoes_Parc.ActiveConnection = ConexaoBd.CnBanco
@@ -190,6 +190,8 @@ Partial Public Class frm_Financeiro_Projecoes
             frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
+        Finally
+            Fechar_Recordset(TbProjecoes_Parc)
         End Try
     End Sub
 
