@@ -10,6 +10,7 @@ Partial Public Class frm_Financeiro_Projecoes
     Inherits System.Windows.Forms.Form
 
     Private Sub Gera_Contas_APagar()
+        Dim emTransacao As Boolean = False
         Try
             If Not X_Permitir_Gerar_Contas_APagar_APartir_da_Projecao_Financeira Then
                 VB.MsgBox("ATENÇÃO. " & vbNewLine & vbNewLine & "O USUÁRIO NÃO TEM PERMISSÃO PARA FAZER LANÇAMENTOS NO" & vbNewLine & " CONTAS APAGAR A PARTIR DA PROJEÇÃO FINANCEIRA!", VB.MsgBoxStyle.Exclamation, My.Application.Info.Title)
@@ -68,6 +69,9 @@ Partial Public Class frm_Financeiro_Projecoes
             frm_Principal.st_Status.Text = "Aguarde... Gerando Cabeçalho Titulos a Pagar."
             System.Windows.Forms.Application.DoEvents()
 
+            CnBanco.BeginTrans()
+            emTransacao = True
+
             CnBanco.Execute("INSERT INTO dbo.TBL_FINANCEIRO_TITULOS_APAGAR(CD_EMPRESA, CD_FILIAL, CD_FORNECEDOR, CD_CARTEIRA, CD_FORMA_PAGAMENTO, CD_LANCAMENTO_PROJECAO,     CD_USUARIO,             CD_USUARIOAT,       DT_EMISSAO,    DT_LANCAMENTO, DS_OBS, NR_DOCUMENTO, VL_TITULO,      DS_ESPECIE, DS_REFERENTE) " & _
                         "SELECT " & vbTab & "    " & vbTab & vbTab & "       " & vbTab & vbTab & "           CD_EMPRESA, CD_FILIAL, CD_ENTIDADE,   CD_CARTEIRA, CD_FORMA_PAGAMENTO, CD_LANCAMENTO,          " & Codigo_Usuario & ", " & Codigo_Usuario & ", DT_LANCAMENTO, DT_LANCAMENTO, DS_OBS, " & lbl_Cod.Text & ", VL_LANCAMENTO, 'PRJ',       DS_REFERENTE FROM DBO.SEL_GERA_TITULOS_APAGAR_FINANCEIRO_PROJECOES WHERE CD_LANCAMENTO = " & lbl_Cod.Text)
             OK.Close()
@@ -86,7 +90,8 @@ Partial Public Class frm_Financeiro_Projecoes
                 Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Name, 0, Contas_APagar, sql)
                 sql = ""
                 If .RecordCount = 0 Then
-                    Cd_Titulo = 0
+                    .Close()
+                    Throw New Exception("Cabeçalho do Contas a Pagar não foi gerado para a Projeção " & lbl_Cod.Text & "!")
                 Else
                     Cd_Titulo = .Fields("CD_LANCAMENTO").Value
                 End If
@@ -126,12 +131,16 @@ Partial Public Class frm_Financeiro_Projecoes
 
             CnBanco.Execute("INSERT INTO DBO.TBL_CUSTOS_DESDOBRADOS(CD_LANCAMENTO,           CD_USUARIO,             CD_USUARIOAT,       CD_ORIGEM, CD_ITEM, DS_NOME_FORMULARIO,              CD_EMPRESA, CD_CENTRO_CUSTO, DT_LANCAMENTO, DT_COMPETENCIA, NR_PERCENTUAL, VL_CUSTO, DT_ATUALIZACAO, DT_CADASTRO, DT_PAGAMENTO, CD_CONTA_GERENCIAL, DS_OBS, CD_VEICULO, CD_OBRA) SELECT                             " & Cd_Titulo & " , " & Codigo_Usuario & ", " & Codigo_Usuario & ", 3,         CD_ITEM, 'frm_Financeiro_Titulos_APagar', CD_EMPRESA, CD_CENTRO_CUSTO, DT_LANCAMENTO, DT_COMPETENCIA, NR_PERCENTUAL, VL_CUSTO, DT_ATUALIZACAO, DT_CADASTRO, DT_PAGAMENTO, CD_CONTA_GERENCIAL, DS_OBS, CD_VEICULO, CD_OBRA FROM DBO.TBL_CUSTOS_DESDOBRADOS WHERE CD_ORIGEM = 21 AND CD_LANCAMENTO = " & lbl_Cod.Text)
 
+            CnBanco.Execute("UPDATE TBL_FINANCEIRO_PROJECOES SET X_GEROU_CP = 1, CD_STATUS = 2 WHERE CD_LANCAMENTO = " & lbl_Cod.Text)
+            CnBanco.CommitTrans()
+            emTransacao = False
+
             VB.MsgBox("CONTAS A PAGAR GERADO COM SUCESSO!" & vbNewLine & "Código Título a Pagar: " & Cd_Titulo, VB.MsgBoxStyle.Information, My.Application.Info.Title)
 
-            CnBanco.Execute("UPDATE TBL_FINANCEIRO_PROJECOES SET X_GEROU_CP = 1, CD_STATUS = 2 WHERE CD_LANCAMENTO = " & lbl_Cod.Text)
             frm_Principal.st_Status.Text = "Pronto. Titulos Gerados com Sucesso."
             Cd_Titulo = 0
         Catch ex As Exception
+            If emTransacao Then CnBanco.RollbackTrans()
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Name, Nothing)
         End Try
     End Sub
