@@ -412,6 +412,7 @@ Public Class frm_Financeiro_Recibos
     Private Sub Localizar()
         Try
             If Codigo_Pesquisado = 0 Then Exit Sub
+            If CStr(Codigo_Pesquisado) <> lbl_Cod.Text Then ReDim Vetor_Dados_Anterior(0)
             ' Clears the fields first, so columns that are null in the row stay blank instead of
             ' keeping the previous record's values.
             Call Type_Cast(Me)
@@ -1185,7 +1186,7 @@ Public Class frm_Financeiro_Recibos
 
             ' Sets or clears the error before Formata_Campos reformats the amounts and refreshes
             ' the total.
-            If txt_VlRecebido.Text > 0 Then
+            If IsNumeric(txt_VlRecebido.Text) AndAlso CDbl(txt_VlRecebido.Text) > 0 Then
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_VlRecebido, "", ErrorIconAlignment.MiddleLeft)
             Else
                 Call Provider_Erro(frm_Principal.ErrorProvider, txt_VlRecebido, "Valor Informado é Inválido.", ErrorIconAlignment.MiddleLeft)
