@@ -83,11 +83,11 @@ Public Class frm_Financeiro_Recibos_Impressao_Coletiva
                 ssql = ssql & " AND (DT_RECIBO BETWEEN CONVERT(DATETIME, '" & Format(CDate(Mid(frm_Principal.st_Periodo.Text, 1, 10)), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(Mid(frm_Principal.st_Periodo.Text, 14, 24)), "yyyy-MM-dd") & "', 102))"
             End If
 
-            ' Only the final date is tested, but the start date is converted too, so a final date
-            ' without a start date raises and the grid is not reloaded. The Validating handlers
+            ' Both dates are tested before they are converted, so a final date without a start
+            ' date applies no date filter. The Validating handlers
             ' copy the start date into the final one and clear the final one when the start is
             ' blanked, so an empty start normally means no date filter.
-            If IsDate(txt_DtFinal_Emissao.Text) Then
+            If IsDate(txt_DtInicial_Emissao.Text) And IsDate(txt_DtFinal_Emissao.Text) Then
                 ssql = ssql & " AND (DT_RECIBO BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial_Emissao.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal_Emissao.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
