@@ -46,7 +46,7 @@ Partial Public Class frm_Financeiro_Renegociacao
                     '--------------------------------------------------------------------------------------------------
                     ' Testa o Percentual do Desconto Maximo
                     '--------------------------------------------------------------------------------------------------
-                    If Vl_Desconto_Maximo = 0 And Vl_Desconto_Maximo_Grupo = 0 Then
+                    If (Trim(Vl_Desconto_Maximo) = "" OrElse Vl_Desconto_Maximo = 0) And (Trim(Vl_Desconto_Maximo_Grupo) = "" OrElse Vl_Desconto_Maximo_Grupo = 0) Then
                         Dim Vl_Calculo_Desconto As String = ""
                         ' Percentage of the balance, e.g. 50 discount on a 400 balance gives 50 /
                         ' 400 * 100 = 12.5.
@@ -260,6 +260,7 @@ Partial Public Class frm_Financeiro_Renegociacao
             grbBoletos.Visible = False
             btnCarteiraRenegociacao.Enabled = True
             btnFormaPagamentoRenegociacao.Enabled = True
+            btnContaCorrenteRenegociacao.Enabled = True
             txtFormaPagamentoRenegociacao.Enabled = True
             lblFormaPagamentoRenegociacao.Enabled = True
             txtCarteiraRenegociacao.Enabled = True
