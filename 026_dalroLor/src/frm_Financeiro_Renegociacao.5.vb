@@ -121,20 +121,19 @@ Partial Public Class frm_Financeiro_Renegociacao
                                              String.Format("WHERE CD_LANCAMENTO = {0} ", Consulta!CD_LANCAMENTO.Value) &
                                              String.Format("  AND NR_PARCELA = {0} ", Consulta!NR_PARCELA.Value))
                             Else
-                                ' On the first renegotiation, interest and fine are stored as the
-                                ' rate fraction (2 becomes 0.02). VL_PARCELA_ORIGINAL receives the
+                                ' On the first renegotiation, VL_PARCELA_ORIGINAL receives the
                                 ' installment value plus the addition.
                                 CnBanco.Execute("UPDATE DBO.TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS " &
                                             "   SET DT_ATUALIZACAO = GETDATE(), " &
                                             String.Format("      DT_VENCIMENTO = {0}, ", Campo_Data) &
                                             If(diasAlterados = False, String.Format("      VL_PARCELA = {0}, ", Replace(CDec(Consulta!VL_SALDO_JUROS.Value + AcrescimoParcela), ",", ".")), "      VL_PARCELA = VL_PARCELA, ") &
                                             String.Format("      VL_DESCONTO_CALCULADO = {0}, ", Replace(CDec(Consulta!VL_DESCONTO.Value), ",", ".")) &
-                                            String.Format("      VL_JUROS_CALCULADO = {0}, ", Replace(CDec(txt_PrJuros_Mensal.Text / 100), ",", ".")) &
-                                            String.Format("      VL_MULTA_CALCULADO = {0}, ", Replace(CDec(txt_PrMulta_Mensal.Text / 100), ",", ".")) &
+                                            String.Format("      VL_JUROS_CALCULADO = ({0} * {1}), ", Replace(CDec(txt_PrJuros_Mensal.Text / 100), ",", "."), Replace(CDec(Consulta!VL_SALDO.Value), ",", ".")) &
+                                            String.Format("      VL_MULTA_CALCULADO = ({0} * {1}), ", Replace(CDec(txt_PrMulta_Mensal.Text / 100), ",", "."), Replace(CDec(Consulta!VL_SALDO.Value), ",", ".")) &
                                             str_juros_multa_ao_dia &
                                             IIf(inclui_calculo_juros_ou_multa,
-                                                String.Format("  VL_JUROS_CALCULADO_BAIXA_TITULOS = {0}, ", Replace(CDec(txt_PrJuros_Mensal.Text / 100), ",", ".")) &
-                                                String.Format("  VL_MULTA_CALCULADO_BAIXA_TITULOS = {0}, ", Replace(CDec(txt_PrMulta_Mensal.Text / 100), ",", ".")), "") &
+                                                String.Format("  VL_JUROS_CALCULADO_BAIXA_TITULOS = ({0} * {1}), ", Replace(CDec(txt_PrJuros_Mensal.Text / 100), ",", "."), Replace(CDec(Consulta!VL_SALDO.Value), ",", ".")) &
+                                                String.Format("  VL_MULTA_CALCULADO_BAIXA_TITULOS = ({0} * {1}), ", Replace(CDec(txt_PrMulta_Mensal.Text / 100), ",", "."), Replace(CDec(Consulta!VL_SALDO.Value), ",", ".")), "") &
                                              If(diasAlterados = False, String.Format("      VL_PARCELA_ORIGINAL = {0}, ", Replace(CDec(Consulta!VL_PARCELA.Value + AcrescimoParcela), ",", ".")), "") &
                                              String.Format("      CD_USUARIOAT = {0} ", Codigo_Usuario) &
                                              String.Format("WHERE CD_LANCAMENTO = {0} ", Consulta!CD_LANCAMENTO.Value) &
