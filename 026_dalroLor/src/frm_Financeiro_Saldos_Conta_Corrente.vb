@@ -192,11 +192,15 @@ Public Class frm_Financeiro_Saldos_Conta_Corrente
                 Tabela = Nothing
             Else
                 If txt_Conta_Corrente.Text <> "" Then
-                    frm_Nome = Me.Name
-                    Call Centra_Pesquisa(frm_PesqFinanceiro_Conta_Corrente, "frm_Financeiro_Conta_Corrente", False, False)
-                    If Not IsNumeric(txt_Conta_Corrente.Text) Then
+                    If Not Array.TrueForAll(Split(txt_Conta_Corrente.Text, ";"), Function(vpConta) IsNumeric(vpConta)) Then
+                        frm_Nome = Me.Name
+                        Call Centra_Pesquisa(frm_PesqFinanceiro_Conta_Corrente, "frm_Financeiro_Conta_Corrente", False, False)
+                    End If
+                    If Not Array.TrueForAll(Split(txt_Conta_Corrente.Text, ";"), Function(vpConta) IsNumeric(vpConta)) Then
                         txt_Conta_Corrente.Text = ""
                         lbl_Conta_Corrente.Text = ""
+                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Corrente, "", ErrorIconAlignment.MiddleLeft)
+                    Else
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Corrente, "", ErrorIconAlignment.MiddleLeft)
                     End If
                 Else
