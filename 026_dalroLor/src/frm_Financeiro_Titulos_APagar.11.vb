@@ -115,10 +115,11 @@ Partial Public Class frm_Financeiro_Titulos_APagar
                     frm_Principal.st_Status.Text = "Aguarde... Buscando Valor Última Cotação."
                     Application.DoEvents()
 
-                    If Not CDbl(.Fields("VL_COTACAO").Value) > 0 Then MsgBox("Valor da Última Cotação é Menor ou Igual a Zero!" & vbNewLine & "Atualização não pode ser Realizada", MsgBoxStyle.Exclamation, My.Application.Info.Title) : Exit Sub
+                    If Not CDbl(.Fields("VL_COTACAO").Value) > 0 Then MsgBox("Valor da Última Cotação é Menor ou Igual a Zero!" & vbNewLine & "Atualização não pode ser Realizada", MsgBoxStyle.Exclamation, My.Application.Info.Title) : Rst.Close() : Exit Sub
 
 
                     If MsgBox("Confirma Atualizar o Valor da Cotação do Título a Pagar?" & vbNewLine & "Data Última Cotação: " & Format(CDate(.Fields("DT_COTACAO").Value), "dd/MM/yyyy") & vbNewLine & "Valor Última Cotação: " & Format(CDbl(.Fields("VL_COTACAO").Value), "#,####0.0000"), MsgBoxStyle.YesNo + MsgBoxStyle.Question, My.Application.Info.Title) = MsgBoxResult.No Then
+                        .Close()
                         Exit Sub
                     End If
 
@@ -312,6 +313,7 @@ Partial Public Class frm_Financeiro_Titulos_APagar
                             End If
                         End If
                     End If
+                    .Close()
                 End With
             End If
 
