@@ -9,6 +9,7 @@ Partial Public Class frm_Financeiro_Titulos_APagar
     ''' even when no account is found.
     ''' </summary>
     Private Sub txt_Cta_Gerencial_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Cta_Gerencial.Validating
+        Dim Rst_Geral As ADODB.Recordset = Nothing
         Try
 
             ' When the text matches txt_DescCampo, no lookup is run. The error icon is cleared
@@ -26,7 +27,7 @@ Partial Public Class frm_Financeiro_Titulos_APagar
                 ' Lets the status bar repaint before the query blocks the UI thread.
                 Application.DoEvents()
 
-                Dim Rst_Geral As New ADODB.Recordset
+                Rst_Geral = New ADODB.Recordset
                 Dim MySql As String
 
                 With Rst_Geral
@@ -105,6 +106,7 @@ Partial Public Class frm_Financeiro_Titulos_APagar
             End If
 
         Catch ex As Exception
+            Fechar_Recordset(Rst_Geral)
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
