@@ -188,7 +188,7 @@ Partial Public Class frm_Financeiro_Titulos_APagar
 
                 ' When X_FORNECEDOR_DESPESA is True, both panels are hidden. Any other value shows
                 ' them.
-                If .Fields("X_FORNECEDOR_DESPESA").Value = True Then
+                If Not IsDBNull(.Fields("X_FORNECEDOR_DESPESA").Value) AndAlso .Fields("X_FORNECEDOR_DESPESA").Value = True Then
                     Panel17.Visible = False
                     Panel16.Visible = False
                 Else
