@@ -40,6 +40,7 @@ Partial Public Class frm_Financeiro_Titulos_APagar
 
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Fornecedor, "Nenhum Fornecedor com este Código", Windows.Forms.ErrorIconAlignment.MiddleLeft)
                         e.Cancel = True
+                        .Close()
                         Exit Sub
 
                     Else
@@ -57,7 +58,7 @@ Partial Public Class frm_Financeiro_Titulos_APagar
 
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Fornecedor, "", Windows.Forms.ErrorIconAlignment.MiddleLeft)
                         Get_Dados_Padrao_Fornecedor()
-                        If .Fields("X_FORNECEDOR_DESPESA").Value = True Then
+                        If Not IsDBNull(.Fields("X_FORNECEDOR_DESPESA").Value) AndAlso .Fields("X_FORNECEDOR_DESPESA").Value = True Then
                             Panel17.Visible = False
                             Panel16.Visible = False
                         Else
@@ -182,7 +183,7 @@ Partial Public Class frm_Financeiro_Titulos_APagar
                             End If
 
                         Else
-                            Cta_Cadastro_Entidade = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, "CD_CONTA_CTB_FOR", "SEL_ENTIDADES_CONTA_CONTABEIS", "CD_ENTIDADE = " & txt_Fornecedor.Text, "", "")
+                            Cta_Cadastro_Entidade = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, "CD_CONTA_CTB_FOR", "SEL_ENTIDADES_CONTA_CONTABEIS", "CD_ENTIDADE = " & txt_Fornecedor.Text & " AND CD_EMPRESA = " & Codigo_Empresa, "", "")
                         End If
 
                         'Quando não for informado o código da conta no cadastro do fornecedor
@@ -247,7 +248,7 @@ Partial Public Class frm_Financeiro_Titulos_APagar
                     End If
 
                 Else
-                    Cta_Cadastro_Entidade = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, "CD_CONTA_CTB_FOR", "SEL_ENTIDADES_CONTA_CONTABEIS", "CD_ENTIDADE = " & txt_Fornecedor.Text, "", "")
+                    Cta_Cadastro_Entidade = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, "CD_CONTA_CTB_FOR", "SEL_ENTIDADES_CONTA_CONTABEIS", "CD_ENTIDADE = " & txt_Fornecedor.Text & " AND CD_EMPRESA = " & Codigo_Empresa, "", "")
                 End If
                 'Fim bloco 1'----------------------------------------------------------------------------------------------------------------------------
 
