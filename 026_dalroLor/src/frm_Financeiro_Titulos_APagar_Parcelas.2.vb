@@ -86,9 +86,9 @@ Partial Public Class frm_Financeiro_Titulos_APagar_Parcelas
                TbPermissoes.Fields("X_EXCLUIR").Value = False And
                TbPermissoes.Fields("X_ALTERAR").Value = False Then
 
-                ' No rights at all: the fields are set the same way as when a permitted Novo or
-                ' Editar runs, but every button that writes data is turned off.
-                DesabilitarControles(grb_Lancamento.Controls, True)
+                ' No rights at all: the fields are locked the same way as when Cancelar runs,
+                ' and every button that writes data is turned off.
+                DesabilitarControles(grb_Lancamento.Controls, False)
                 btn_Novo.Enabled = False
                 btn_Salvar.Enabled = False
                 btn_Editar.Enabled = False
@@ -170,7 +170,7 @@ Partial Public Class frm_Financeiro_Titulos_APagar_Parcelas
                                 lab_VlParcela_Moeda.Enabled = True
                             Else
                                 txt_VlParcela_Moeda.Enabled = False
-                                txt_VlParcela_Moeda.Enabled = False
+                                lab_VlParcela_Moeda.Enabled = False
                                 txt_VlParcela_Moeda.BackColor = System.Drawing.SystemColors.ButtonFace
                             End If
 
