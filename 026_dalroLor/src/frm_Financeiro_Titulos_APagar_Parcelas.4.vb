@@ -479,15 +479,17 @@ Partial Public Class frm_Financeiro_Titulos_APagar_Parcelas
 
                     dgv_Detalhamento.ClearSelection()
 
-                    ' The row index is the instalment number minus one, which assumes numbers run
-                    ' 1..n. Example: with 4 rows, instalment 3 selects row 2, and instalment 6
-                    ' selects the last row. A number below 1 gives a negative index, which throws
-                    ' into the Catch.
-                    If IsNumeric(ed_NrParcela.Text) Then _
-                        If ed_NrParcela.Text > dgv_Detalhamento.RowCount Then _
-                        dgv_Detalhamento.Rows(dgv_Detalhamento.RowCount - 1).Selected = True _
-                        Else _
-                        dgv_Detalhamento.Rows(ed_NrParcela.Text - 1).Selected = True
+                    ' The row whose NR_PARCELA equals the instalment number is selected. When no
+                    ' row matches, nothing is selected.
+                    If IsNumeric(ed_NrParcela.Text) Then
+                        For Each linha As DataGridViewRow In dgv_Detalhamento.Rows
+                            Dim item As DataRowView = TryCast(linha.DataBoundItem, DataRowView)
+                            If item IsNot Nothing AndAlso Not IsDBNull(item("NR_PARCELA")) AndAlso CDec(item("NR_PARCELA")) = CDec(ed_NrParcela.Text) Then
+                                linha.Selected = True
+                                Exit For
+                            End If
+                        Next
+                    End If
 
                 End If
 
