@@ -34,7 +34,7 @@ Partial Public Class frm_Financeiro_Titulos_APagar_Parcelas
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
             End With
 
-            Sql = "SELECT * FROM DBO.TBL_FINANCEIRO_TITULOS_APAGAR_PARCELAS WHERE (CD_LANCAMENTO = " & CLng(ed_Lancamento.Text) & ")"
+            Sql = "SELECT * FROM DBO.TBL_FINANCEIRO_TITULOS_APAGAR_PARCELAS WHERE (CD_LANCAMENTO = " & CLng(ed_Lancamento.Text) & ") ORDER BY NR_PARCELA"
             Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst_Aux, Sql)
             Sql = String.Empty
             If Rst_Aux.RecordCount > 0 Then
