@@ -291,7 +291,7 @@ Partial Public Class frm_Financeiro_Titulos_AReceber
                 If btn_Salvar.Enabled = False AndAlso X_Gera_Parcelas_Automaticamente_Lancamento_Contas_Pagar_Receber = False Then
                     If MsgBox("Deseja Informar as Parcelas?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = MsgBoxResult.Yes Then
                         btn_Detalhamento_Parcelas_Click(Me, e)
-                        If btn_Custos.Enabled = True Then
+                        If btn_Custos.Enabled = True AndAlso X_Detalhar_Custos_Automatico = False Then
                             frm_Chamou = Me.Name
                             Centra_Detalhamento(frm_Custos_Desdobramentos, 0)
                         End If
