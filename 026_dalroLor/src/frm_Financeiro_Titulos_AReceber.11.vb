@@ -345,9 +345,11 @@ Partial Public Class frm_Financeiro_Titulos_AReceber
                     System.Windows.Forms.Application.DoEvents()
                     If CDbl(.Fields!VL_COTACAO.Value) <= 0 Then
                         MsgBox("Valor da Última Cotação é Menor ou Igual a Zero!" & vbCrLf & "Atualização não pode ser Realizada", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                        .Close()
                         Exit Sub
                     Else
                         If MsgBox("Confirma Atualizar o Valor da Cotação do Título a Receber?" & vbCrLf & "Data Última Cotação: " & Format(CDate(.Fields!DT_COTACAO.Value), "dd/MM/yyyy") & vbCrLf & "Valor Última Cotação: " & Format(CDbl(.Fields!VL_COTACAO.Value), "#,####0.0000"), MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.No Then
+                            .Close()
                             Exit Sub
                         End If
                     End If
