@@ -91,6 +91,7 @@ Partial Public Class frm_Financeiro_Titulos_AReceber
                                 If .Fields("VL_CUSTO").Value <> CDbl(txt_VlTitulo.Text) Then vRet = True
                             End If
                         End If
+                        .Close()
                     End With ' ================>> Rst
                 End With
             End If
@@ -112,7 +113,7 @@ Partial Public Class frm_Financeiro_Titulos_AReceber
                 Dim vSql As String
                 vSql = "SELECT CD_TIPO_PAGAMENTO " & _
                        "FROM DBO.TBL_FINANCEIRO_FORMAS_PAGAMENTO " & _
-                       "WHERE CD_FORMA_PAGAMENTO = " & CLng(txt_FrPagto.Text)
+                       "WHERE CD_FORMA_PAGAMENTO = " & Cd_Forma_Pagamento
 
                 Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, RdoSql, vSql)
 
@@ -257,7 +258,7 @@ Partial Public Class frm_Financeiro_Titulos_AReceber
 
                             valorAjuste = CalcularValorAjusteParcela(vDifCentavos, r_Rec.AbsolutePosition, gerarDiferencaPrimeiraParcela)
 
-                            If IsNumeric(txt_Moeda.Text) And CDbl(txt_VlCotacao.Text) > 0 Then
+                            If IsNumeric(txt_Moeda.Text) AndAlso CDbl(txt_VlCotacao.Text) > 0 Then
 
                                 CnBanco.Execute("INSERT INTO TBL_FINANCEIRO_TITULOS_ARECEBER_PARCELAS (    CD_LANCAMENTO, " & _
                                                 "              CD_CARTEIRA, " & _
