@@ -17,7 +17,7 @@ Partial Public Class frm_Financeiro_Titulos_AReceber
             If Not Trim(txt_DtCompetencia.Text) = "" Then
                 ' An entry shorter than two characters makes Substring throw, and a non-numeric
                 ' month makes CDbl throw; both end in the Catch block rather than the error icon.
-                If CDbl(txt_DtCompetencia.Text.Substring(0, 2)) > 12 Then
+                If CDbl(txt_DtCompetencia.Text.Substring(0, 2)) > 12 OrElse CDbl(txt_DtCompetencia.Text.Substring(0, 2)) < 1 Then
                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_DtCompetencia, "Mês inválido", ErrorIconAlignment.MiddleLeft)
                 Else
                     If txt_DtCompetencia.Text.Length = 4 Then
