@@ -123,7 +123,7 @@ Partial Public Class frm_Financeiro_Titulos_AReceber
             System.Windows.Forms.Application.DoEvents()
 
             With ConexaoBd.CnBanco
-                ' String.Format fills only the two dates, both as dd/MM/yyyy. The source key is
+                ' String.Format fills only the two dates, both as yyyyMMdd. The source key is
                 ' appended after the formatted text. CD_ORIGEM_DADOS is fixed at 1 for every copy,
                 ' and both user columns take the current user.
                 .Execute("INSERT INTO DBO.TBL_FINANCEIRO_TITULOS_ARECEBER " &
@@ -140,8 +140,8 @@ Partial Public Class frm_Financeiro_Titulos_AReceber
                                                                                 "CAST('{1}' AS DATE), " & "DS_OBS, DS_REFERENTE, DS_ESPECIE, NR_DOCUMENTO, VL_TITULO, CD_HISTORICO, CD_MOEDA, VL_COTACAO, VL_TITULO_MOEDA, 1              , CD_VENDEDOR, CD_AVALISTA, NR_CONTRATO, CD_CONTA_GERENCIAL, CD_TABELA_CONTABIL, DT_COMPETENCIA " &
                                                                                 "FROM DBO.TBL_FINANCEIRO_TITULOS_ARECEBER " &
                                                                                 "WHERE (CD_LANCAMENTO = ",
-                                                                                        DataLancamento.ToString("dd/MM/yyyy"),
-                                                                                        DataLancamento.ToString("dd/MM/yyyy")) & lbl_Cod.Text & ")")
+                                                                                        DataLancamento.ToString("yyyyMMdd"),
+                                                                                        DataLancamento.ToString("yyyyMMdd")) & lbl_Cod.Text & ")")
                 ' Reads the key of the header just inserted. It must run before any other insert
                 ' into this table, or the instalments and cost splits would attach to the wrong
                 ' bill.
@@ -279,7 +279,7 @@ Partial Public Class frm_Financeiro_Titulos_AReceber
                 If .RecordCount > 0 Then
                     ' DefaultButton2 makes No the default answer, so pressing Enter does not
                     ' replace the current entry.
-                    If MsgBox("REGISTRO DUPLICADO!" & vbCr & "Deseja Visualizar o Lançamento?", MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2 Or MsgBoxStyle.YesNo, My.Application.Info.Title) = vbNo Then Exit Sub
+                    If MsgBox("REGISTRO DUPLICADO!" & vbCr & "Deseja Visualizar o Lançamento?", MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2 Or MsgBoxStyle.YesNo, My.Application.Info.Title) = vbNo Then .Close() : Exit Sub
                     If txt_Codigo.Enabled Then txt_Codigo.Focus()
 
                     ' When several bills match, only the first returned row is loaded.
@@ -324,8 +324,10 @@ Partial Public Class frm_Financeiro_Titulos_AReceber
                     ' COUNT(*) always returns exactly one row, so this field is present even when
                     ' no settlement exists.
                     If .Fields("TOTAL").Value > 0 Then
+                        .Close()
                         Return True
                     Else
+                        .Close()
                         Return False
                     End If
                 End With
@@ -365,6 +367,8 @@ Partial Public Class frm_Financeiro_Titulos_AReceber
                 If .Fields("X_DUPLICATA").Value = False Then
                     MsgBox("Não é Permitida a Impressão de Duplicata para a Carteira:" & Chr(13) & _
                         Trim(txt_Carteira.Text) & " - " & Me.lbl_Carteira.Text, MsgBoxStyle.Critical, My.Application.Info.Title)
+                    .Close()
+                    frm_Principal.st_Status.Text = "Pronto."
                     Exit Sub
                 End If
 
