@@ -418,6 +418,7 @@ Partial Public Class frm_Forma_Pagamento
         Try
             ' The search dialog is modal, so it has closed and set Variaveis.Codigo_Pesquisado
             ' before the name lookup reads it.
+            Codigo_Pesquisado = 0
             Call GerarFormularioPesquisaProdutorRural()
             Call FuncoesPraticagem.BuscaNomePesquisaSecundaria(Variaveis.Codigo_Pesquisado, "TBL_FINANCEIRO_FORMAS_PAGAMENTO_BANDEIRAS", Me.lblBandeira, Me.txtBandeira, "DS_BANDEIRA", "CD_BANDEIRA", "", False, False)
 
@@ -501,7 +502,7 @@ Partial Public Class frm_Forma_Pagamento
             Call FuncoesPraticagem.BuscaNomePesquisaSecundaria(Variaveis.Codigo_Pesquisado, "TBL_CARTEIRAS_DIGITAIS", lblCarteiraDigital, txtCarteiraDigital, "DS_NOME", "NR_IDENTIFICACAO", "", False, False)
 
             AtivarCampoQrCode()
-            Provider_Erro(frm_Principal.ErrorProvider, Me.txtBandeira, "", ErrorIconAlignment.MiddleLeft)
+            Provider_Erro(frm_Principal.ErrorProvider, Me.txtCarteiraDigital, "", ErrorIconAlignment.MiddleLeft)
         Catch exc As Exception
             Trata_Erros(exc.Message & vbCrLf & _
                         "Natureza do Evento: " & _
