@@ -206,6 +206,8 @@ Partial Public Class frm_Forma_Pagamento
     ''' </summary>
     Private Sub Copiar_Registro()
 
+        Dim Em_Transacao As Boolean = False
+
         Try
 
             'Verificar se existe um registro carregado, caso contrário, será exibida uma mensagem de erro.
@@ -228,6 +230,8 @@ Partial Public Class frm_Forma_Pagamento
             Application.DoEvents()
 
             'Adicionar o registro
+            CnBanco.BeginTrans()
+            Em_Transacao = True
             CnBanco.Execute("INSERT INTO DBO.TBL_FINANCEIRO_FORMAS_PAGAMENTO (" &
                             "CD_USUARIO,             " &
                             "CD_USUARIOAT,       " &
@@ -365,8 +369,8 @@ Partial Public Class frm_Forma_Pagamento
 
             ' The interval insert copies CD_ITEM, NR_DIAS and NR_DIAS_LIMITE of every row of the
             ' source code under the new code. The source rows are only read. If this insert
-            ' throws, the header row from the first insert remains, the error goes to Trata_Erros
-            ' and the copy is not loaded.
+            ' throws, the header row from the first insert is rolled back, the error goes to
+            ' Trata_Erros and the copy is not loaded.
             frm_Principal.st_Status.Text = "Aguarde... Copiando Registro."
             Application.DoEvents()
 
@@ -384,6 +388,8 @@ Partial Public Class frm_Forma_Pagamento
                             " FROM DBO.TBL_FINANCEIRO_FORMAS_PAGAMENTO_DIAS" &
                             " WHERE (CD_FORMA_PAGAMENTO = " & lbl_Cod.Text & ")")
 
+            CnBanco.CommitTrans()
+            Em_Transacao = False
 
             'Preparar a pesquisa para carregar o novo registro inserido.
             Codigo_Pesquisado = Cd_FrPagto
@@ -397,6 +403,7 @@ Partial Public Class frm_Forma_Pagamento
             frm_Principal.st_Status.Text = "Pronto."
 
         Catch ex As Exception
+            If Em_Transacao Then CnBanco.RollbackTrans()
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
 
