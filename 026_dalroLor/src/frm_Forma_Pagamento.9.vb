@@ -31,6 +31,7 @@ Partial Public Class frm_Forma_Pagamento
         Try
             If Not IsNumeric(lbl_Cod.Text) Then
                 lbl_Cod.Text = ""
+                Exit Sub
             End If
             Dim ds_Pesquisa As New DataSet
             Dim bs_Dados As New BindingSource
@@ -41,7 +42,7 @@ Partial Public Class frm_Forma_Pagamento
                                    "'Remover' AS X_EXCLUIR " &
                                    "FROM DBO.TBL_FINANCEIRO_FORMAS_PAGAMENTO_DIAS " &
                                    "WHERE (CD_FORMA_PAGAMENTO = " & lbl_Cod.Text & ") " &
-                                   "ORDER BY CD_FORMA_PAGAMENTO"
+                                   "ORDER BY CD_ITEM"
 
             frm_Principal.st_Status.Text = "Aguarde... Pesquisando Intervalos da Forma de Pagamento."
             System.Windows.Forms.Application.DoEvents()
@@ -78,7 +79,7 @@ Partial Public Class frm_Forma_Pagamento
             With rs_Grupo
                 .ActiveConnection = ConexaoBd.CnBanco
                 .CursorLocation = ADODB.CursorLocationEnum.adUseClient
-                strSQL = "SELECT * FROM DBO.TBL_FINANCEIRO_FORMAS_PAGAMENTO_DIAS WHERE (CD_FORMA_PAGAMENTO = " & lbl_Cod.Text & ")"
+                strSQL = "SELECT * FROM DBO.TBL_FINANCEIRO_FORMAS_PAGAMENTO_DIAS WHERE (CD_FORMA_PAGAMENTO = " & lbl_Cod.Text & ") ORDER BY CD_ITEM"
                 Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, rs_Grupo, strSQL)
                 strSQL = ""
                 If .RecordCount > 0 Then
@@ -178,7 +179,7 @@ Partial Public Class frm_Forma_Pagamento
     End Sub
     Private Sub txt_PrAdministradora_TEF_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_PrAdministradora_TEF.Validating
         Try
-            If txt_Entidade.Text = txt_DescCampo Then Exit Sub
+            If txt_PrAdministradora_TEF.Text = txt_DescCampo Then Exit Sub
 
             Call Formata_Campos()
 
@@ -198,7 +199,7 @@ Partial Public Class frm_Forma_Pagamento
     End Sub
     Private Sub txt_PrMarkup_Tabela_Preco_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt_PrMarkup_Tabela_Preco.Validating
         Try
-            If txt_Entidade.Text = txt_DescCampo Then Exit Sub
+            If txt_PrMarkup_Tabela_Preco.Text = txt_DescCampo Then Exit Sub
 
             Call Formata_Campos()
 
