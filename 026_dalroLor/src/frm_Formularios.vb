@@ -203,11 +203,11 @@ Finaliza:
             frm_Principal.st_Status.Text = "Aguarde... Excluíndo Dados."
             Application.DoEvents()
             If IsNumeric(lbl_Cod.Text) = True Then
-                If MsgBox("Confirma Exclusão do Formulário : " & txt_Formulario.Text & "?", vbYesNo + vbQuestion + vbDefaultButton2, My.Application.Info.Title) = MsgBoxResult.No Then Exit Sub
+                If MsgBox("Confirma Exclusão do Formulário : " & txt_Formulario.Text & "?", vbYesNo + vbQuestion + vbDefaultButton2, My.Application.Info.Title) = MsgBoxResult.No Then frm_Principal.st_Status.Text = "Pronto." : Exit Sub
                 Call Loading_Inicia(False)
                 Call Deleta_Dados("TBL_FORMULARIOS", "(CD_FORMULARIO = " & lbl_Cod.Text & ")")
             Else
-                If MsgBox("Cancelar Cadastro?", vbYesNo + vbQuestion + vbDefaultButton2, My.Application.Info.Title) = MsgBoxResult.No Then Exit Sub
+                If MsgBox("Cancelar Cadastro?", vbYesNo + vbQuestion + vbDefaultButton2, My.Application.Info.Title) = MsgBoxResult.No Then frm_Principal.st_Status.Text = "Pronto." : Exit Sub
             End If
             ' After a delete, or after discarding a new entry, the screen returns to an empty new
             ' record.
@@ -225,8 +225,9 @@ Finaliza:
 
             If btn_Salvar.Enabled = False Then Exit Sub
 
-            ' Queues a Tab so the focused field loses focus and its own Validating handler runs.
-            SendKeys.Send("{TAB}")
+            ' Sends a Tab and waits for it, so the focused field loses focus and its own Validating
+            ' handler runs before the checks below.
+            SendKeys.SendWait("{TAB}")
 
             frm_Principal.st_Status.Text = "Aguarde... Validando Campos Obrigatórios."
 
@@ -455,6 +456,7 @@ Finaliza:
                 Else
                     ed_Arquivo_Relatorio.Text = ""
                     lk_Arquivo_Relatorio.Text = ""
+                    Caminho_Arquivo = ""
                 End If
 
                 frm_Principal.st_Status.Text = "Aguarde... Atualizando Relacionamentos."
@@ -762,6 +764,8 @@ Finaliza:
                             Exit Sub
                         Case MsgBoxResult.Yes
                             Call Gravar(0)
+                            ' A save that failed leaves Salvar enabled, and the screen stays open.
+                            If btn_Salvar.Enabled = True Then e.Cancel = True : Exit Sub
                             GoTo Temp
                         Case MsgBoxResult.No
                             frm_Principal.ErrorProvider.Clear()
