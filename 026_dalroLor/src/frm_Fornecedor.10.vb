@@ -22,6 +22,7 @@ Partial Public Class frm_Fornecedor
                 End With
 
                 S_SQL = "SELECT CD_REGIAO, DS_REGIAO FROM DBO.TBL_REGIAO WHERE CD_REGIAO = " & txt_Regiao.Text
+                Try
                 Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, Rst, S_SQL)
                 S_SQL = System.String.Empty
                 If Rst.RecordCount = 0 Then
@@ -34,8 +35,10 @@ Partial Public Class frm_Fornecedor
                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_Regiao, "", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
                 End If
 
-                Rst.Close()
-                Rst = Nothing
+                Finally
+                    Fechar_Recordset(Rst)
+                    Rst = Nothing
+                End Try
 
             Else
                 ' Non-numeric or empty text is accepted without a lookup. Only the label and error
