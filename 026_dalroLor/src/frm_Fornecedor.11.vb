@@ -316,6 +316,8 @@ Partial Public Class frm_Fornecedor
 
     Private Sub btn_Gerar_Contas_Fornecedores_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Gerar_Contas_Fornecedores.Click
 
+        Dim TbEntidadesGeradorContas As ADODB.Recordset = Nothing
+
         Try
 
             Dim Resposta As Integer
@@ -330,7 +332,7 @@ Partial Public Class frm_Fornecedor
 
             Application.DoEvents()
 
-            Dim TbEntidadesGeradorContas As New ADODB.Recordset
+            TbEntidadesGeradorContas = New ADODB.Recordset
             With TbEntidadesGeradorContas
                 .ActiveConnection = CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
@@ -373,6 +375,10 @@ Partial Public Class frm_Fornecedor
             Application.DoEvents()
 
         Catch ex As Exception
+
+            Fechar_Recordset(TbEntidadesGeradorContas)
+
+            frm_Principal.st_Status.Text = "Pronto."
 
             Trata_Erros("" & ex.Message & vbCrLf & _
                               "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
