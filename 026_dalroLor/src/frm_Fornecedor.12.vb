@@ -599,16 +599,14 @@ Partial Public Class frm_Fornecedor
         Call SemFocus(Me, txt_DDD_Fax, 1)
     End Sub
 
-    Private Sub txT_DDD_Celular_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_DDD_Celular.GotFocus,
-                                                                                                            txt_DDD.GotFocus
+    Private Sub txT_DDD_Celular_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_DDD_Celular.GotFocus
         Call ComFocus(Me, txt_DDD_Celular, "Número do DDD do Celular.", 0)
     End Sub
     Private Sub txT_DDD_Celular_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_DDD_Celular.KeyPress,
                                                                                                                             txt_DDD.KeyPress
         e.KeyChar = Convert.ToChar(Numeros(Convert.ToInt32(e.KeyChar)))
     End Sub
-    Private Sub txT_DDD_Celular_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DDD_Celular.LostFocus,
-                                                                                                        txt_DDD.LostFocus
+    Private Sub txT_DDD_Celular_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_DDD_Celular.LostFocus
         Call SemFocus(Me, txt_DDD_Celular, 1)
     End Sub
 
