@@ -98,7 +98,10 @@ Partial Public Class frm_Fornecedor
                 ' DefaultButton2 makes No the default, so pressing Enter does not delete.
                 If MsgBox("Confirma Exclusão do Fornecedor : " & txt_Entidade.Text & "?",
                           MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2 + MsgBoxStyle.YesNo,
-                          My.Application.Info.Title) = vbNo Then Exit Sub
+                          My.Application.Info.Title) = vbNo Then
+                    frm_Principal.st_Status.Text = "Pronto."
+                    Exit Sub
+                End If
 
                 ' Only a numeric code marks a saved supplier. Its documents are matched by this
                 ' form's Name as well as the code, so renaming the form would leave them
@@ -115,7 +118,10 @@ Partial Public Class frm_Fornecedor
             Else
                 If MsgBox("Cancelar Cadastro?",
                           MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2 + MsgBoxStyle.YesNo,
-                          My.Application.Info.Title) = vbNo Then Exit Sub
+                          My.Application.Info.Title) = vbNo Then
+                    frm_Principal.st_Status.Text = "Pronto."
+                    Exit Sub
+                End If
             End If
 
             ' Reached after a deletion or a confirmed cancel, and both leave a blank entry.
