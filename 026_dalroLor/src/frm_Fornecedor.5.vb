@@ -440,6 +440,7 @@ Partial Public Class frm_Fornecedor
                         End If
                     End If
                 End With
+                Fechar_Recordset(TbTempFinanceira)
                 Dim ExisteContabil As Boolean = False
 
                 Call Localizar()
