@@ -134,9 +134,9 @@ Partial Public Class frm_Fornecedor
                     If IsDBNull(.Fields("CD_CENTRO_CUSTO").Value) = False Then txtContabilCentroCustoCompra.Text = .Fields("CD_CENTRO_CUSTO").Value
                     If IsDBNull(.Fields("DS_CENTRO_CUSTO").Value) = False Then lblContabilCentroCustoCompra.Text = .Fields("DS_CENTRO_CUSTO").Value
                     If IsNumeric(.Fields("PR_COTA_CAPITAL_FUNRURAL").Value) = True Then txt_PrCota_Capital_Funrural.Text = .Fields("PR_COTA_CAPITAL_FUNRURAL").Value
-                    ' This assignment has no DBNull guard, unlike its neighbours. A null
-                    ' percentage raises and jumps to the Catch.
-                    txtPercentualRATFunrural.Text = .Fields("PR_RAT_FUNRURAL").Value
+                    ' Like its neighbours, a null percentage is skipped and the control keeps
+                    ' its previous text.
+                    If IsDBNull(.Fields("PR_RAT_FUNRURAL").Value) = False Then txtPercentualRATFunrural.Text = .Fields("PR_RAT_FUNRURAL").Value
                     ' The stored flag is used directly as the item index, so each combo's items
                     ' must follow the stored codes in order (0, 1, ...). A DBNull or out-of-range
                     ' value raises, and the Catch runs with the remaining fields left unfilled.
@@ -189,7 +189,7 @@ Partial Public Class frm_Fornecedor
                             msSQL = "SELECT DS_ENTIDADE FROM DBO.TBL_ENTIDADES WHERE (CD_ENTIDADE = " & txt_Transportador.Text & ") AND (X_TRANSPORTADOR = 1)"
                             Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rs2, msSQL)
                             msSQL = String.Empty
-                            lbl_Transportador.Text = .Fields("DS_ENTIDADE").Value
+                            If Not .EOF Then lbl_Transportador.Text = .Fields("DS_ENTIDADE").Value
                             .Close()
                             rs2 = Nothing
                         End With
