@@ -109,13 +109,12 @@ Partial Public Class frm_Fornecedor
                     rst_Cidades.Close()
                     rst_Cidades = Nothing
                     ' An empty CIDADE from the service means the postal code was not found.
-                    ' This check runs after the database lookup, so on success it also clears
-                    ' the txt_Cidade error set above.
+                    ' This check runs after the database lookup and leaves the txt_Cidade
+                    ' error set above as it is.
                     If Ds_CEP.Tables(0).Rows(0).Item("CIDADE").ToString.Trim.ToUpper = "" Then
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_CEP, "CEP Nr. " & txt_CEP.Text & " não Localizado.", ErrorIconAlignment.MiddleLeft)
                     Else
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_CEP, "", ErrorIconAlignment.MiddleLeft)
-                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Cidade, "", ErrorIconAlignment.MiddleLeft)
                     End If
                 End If
             End If
@@ -162,7 +161,7 @@ Partial Public Class frm_Fornecedor
             ' Reset before reading so a value from an earlier load never survives a company
             ' without the flag.
             X_Gera_Conta_Adto = False
-            If IsNumeric(rst_Config.Fields("X_GERAR_CONTA_ADIANTAMENTO_FORNECEDOR_AUTOMATICO").Value) And rst_Config.Fields("X_GERAR_CONTA_ADIANTAMENTO_FORNECEDOR_AUTOMATICO").Value = True Then
+            If IsNumeric(rst_Config.Fields("X_GERAR_CONTA_ADIANTAMENTO_FORNECEDOR_AUTOMATICO").Value) AndAlso rst_Config.Fields("X_GERAR_CONTA_ADIANTAMENTO_FORNECEDOR_AUTOMATICO").Value = True Then
                 X_Gera_Conta_Adto = True
             End If
             ' The advance account code is copied only when numeric; anything else, including
@@ -212,6 +211,11 @@ Partial Public Class frm_Fornecedor
                             Exit Sub
                         Case MsgBoxResult.Yes
                             Call Gravar(0)
+                            ' A save that failed leaves Salvar enabled, and the form stays open.
+                            If btn_Salvar.Enabled Then
+                                e.Cancel = True
+                                Exit Sub
+                            End If
                         Case MsgBoxResult.No
                             ' Clearing the errors lets Verifica_ErrorProvider below allow the
                             ' close after the user discards changes.
