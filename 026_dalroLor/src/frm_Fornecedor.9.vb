@@ -280,6 +280,8 @@ Partial Public Class frm_Fornecedor
                         ' Localizar goes straight into edit mode. This depends on this form still
                         ' having focus.
                         SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Editar) & "}")
+                        .Close()
+                        rs = Nothing
                         Return True
                     ElseIf txt_NrCNPJ.Text <> "00.000.000/0000-00" Then
                         ' DefaultButton2 makes No the default, so pressing Enter does not jump
@@ -301,9 +303,14 @@ Partial Public Class frm_Fornecedor
 
                             Localizar()
                             SendKeys.Send("{" & Busca_Descricao_Tecla(Cd_Editar) & "}")
+                            .Close()
+                            rs = Nothing
                             Return True
                         Else
                             ' User declined, so the caller should not treat the CNPJ as resolved.
+                            .Close()
+                            rs = Nothing
+                            frm_Principal.st_Status.Text = "Pronto."
                             Return False
                         End If
                     End If
