@@ -9,6 +9,8 @@ Partial Public Class frm_Fracionamento
     ''' </summary>
     Private Sub Finaliza_Ordem_Producao()
 
+        Dim Rst_Estoque As ADODB.Recordset = Nothing
+
         Try
 
             ' A non-numeric code means no entry is loaded, so it returns without a message. The
@@ -47,7 +49,6 @@ Partial Public Class frm_Fracionamento
             frm_Principal.st_Status.Text = "Aguarde... Atualizando Estoque - Gerando Entrada."
             Application.DoEvents()
 
-            Dim Rst_Estoque As ADODB.Recordset
             Dim sSql As String
 
             Rst_Estoque = New ADODB.Recordset
@@ -164,6 +165,8 @@ Partial Public Class frm_Fracionamento
             Localizar()
 
         Catch ex As Exception
+
+            Fechar_Recordset(Rst_Estoque)
 
             ' Nested so that a failing cancel does not replace the original error passed to
             ' Trata_Erros.
