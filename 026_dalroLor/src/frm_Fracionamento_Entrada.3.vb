@@ -166,7 +166,7 @@ Partial Public Class frm_Fracionamento_Entrada
             st_Status.Text = "Pronto."
 
         Catch Ex as Exception
-            Call TbFracionamento_Entrada.CancelUpdate()
+            If TbFracionamento_Entrada.State = adStateOpen Then Call TbFracionamento_Entrada.CancelUpdate()
             Call Trata_Erros(Ex.Message & ControlChars.NewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name)
         End Try
     End Sub
@@ -174,6 +174,8 @@ Partial Public Class frm_Fracionamento_Entrada
     Private Sub Localizar()
         Try
             If Codigo_Pesquisado = 0 Then Exit Sub
+
+            If ed_Item.Text <> CStr(Codigo_Pesquisado) Then ReDim Vetor_Dados_Anterior(0)
 
             Call Type_Cast(Me)
 
@@ -267,6 +269,7 @@ Partial Public Class frm_Fracionamento_Entrada
                    MsgBox("Salvar Registro?", vbQuestion + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then
 
                     Call Gravar(0)
+                    If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) = True Then Return
                 End If
             End If
 
