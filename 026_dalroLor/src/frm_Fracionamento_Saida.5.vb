@@ -120,6 +120,7 @@ Partial Public Class frm_Fracionamento_Saida
                 RC = cn
                 RC.ActiveConnection = CnBanco
                 RC.CursorLocation = CursorLocationEnum.adUseClient
+                Try
                 SQL = "SELECT CD_MATERIAL, DS_MATERIAL, DS_ABREVIATURA, VL_CUSTO_MEDIO FROM DBO.SEL_MATERIAIS_PESQUISA WHERE (CD_MATERIAL = " & txt_Produto.Text & " OR CD_CODBARRA = '" & txt_Produto.Text & "' OR CD_IDENTIFICACAO = '" & txt_Produto.Text & "') AND (CD_FILIAL = " & frm_Fracionamento.ed_Filial.Text & ") AND (X_ATIVO = 1) AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "' OR CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')"
                 Call Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, cn, SQL)
                 SQL = String.Empty
@@ -139,6 +140,7 @@ Partial Public Class frm_Fracionamento_Saida
                 If RC.RecordCount = 0 Then
                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_Produto, "Nenhum Produto com este Código.", ErrorIconAlignment.MiddleLeft)
                     e.Cancel = True
+                    Exit Sub
                 Else
                     lbl_Produto.Text = RC.Fields("DS_MATERIAL").Value
                     lbl_Unidade.Text = RC.Fields("DS_ABREVIATURA").Value
@@ -208,7 +210,9 @@ Partial Public Class frm_Fracionamento_Saida
                                                             btn_Lote,
                                                             False)
 
-                RC.Close()
+                Finally
+                    Fechar_Recordset(RC)
+                End Try
                 cn = Nothing
                 RC = Nothing
             ElseIf txt_Produto.Text <> "" Then
