@@ -71,6 +71,7 @@ Partial Public Class frm_Fracionamento_Saida
                           " CD_ALMOXARIFADO = " & txt_Almoxarifado.Text & " AND (CD_EMPRESA = " & _
                           Codigo_Empresa & ") AND (CD_FILIAL = " & Codigo_Filial & ")"
                     Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, RsArquivos, Sql)
+                    Try
                     Sql = String.Empty
 
                     'Verificar se Encontra-se Vazio.
@@ -85,9 +86,11 @@ Partial Public Class frm_Fracionamento_Saida
                         Call Provider_Erro(frm_Principal.ErrorProvider, txt_Almoxarifado, "", ErrorIconAlignment.MiddleLeft)
                     End If
 
+                    Finally
                     'Fechar e Apagar Objeto
-                    Call .Close()
+                    Fechar_Recordset(RsArquivos)
                     RsArquivos = Nothing
+                    End Try
                 End With
             Else
                 'Void
