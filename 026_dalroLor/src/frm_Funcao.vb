@@ -267,6 +267,7 @@ Public Class frm_Funcao
             If IsNumeric(lbl_Cod.Text) Then
                 '-> PERGUNTA SE USUÁRIO REALMENTE DESEJA EXCLUÍR DADOS
                 If MsgBox("Confirma Exclusão da Função : " & Me.txt_Funcao.Text & "?", (MsgBoxStyle.Question + (MsgBoxStyle.DefaultButton2 + MsgBoxStyle.YesNo)), My.Application.Info.Title) = MsgBoxResult.No Then
+                    frm_Principal.st_Status.Text = "Pronto."
                     Exit Sub
                 End If
 
@@ -278,6 +279,7 @@ Public Class frm_Funcao
             Else
                 'PERGUNTA SE USUÁRIO REALMENTE DESEJA CANCELAR CADASTRO
                 If MsgBox("Cancelar Cadastro?", (MsgBoxStyle.Question + (MsgBoxStyle.DefaultButton2 + MsgBoxStyle.YesNo)), My.Application.Info.Title) = MsgBoxResult.No Then
+                    frm_Principal.st_Status.Text = "Pronto."
                     Exit Sub
                 End If
             End If
@@ -505,6 +507,12 @@ Public Class frm_Funcao
                         Case MsgBoxResult.Yes
                             '-> GRAVA REGISTRO
                             call Gravar(0)
+
+                            '-> SE REGISTRO NÃO FOI GRAVADO, CANCELA FECHAMENTO DO FORMULÁRIO
+                            If btn_Salvar.Enabled Then
+                                e.Cancel = True
+                                Exit Sub
+                            End If
                         Case MsgBoxResult.No
                             '-> LIMPA TODOS OS ERROS QUE ESTAVAM SENDO MOSTRADOS
                             frm_Principal.ErrorProvider.Clear()
