@@ -71,6 +71,7 @@ Partial Public Class frm_Funcionario
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Name, 0, Localizar, Sql)
                     Sql = String.Empty
                     If .RecordCount = 0 Then
+                        txt_Cidade.Text = ""
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Cidade,
                                       "Nenhuma Cidade Localizado no Banco de Dados com o CEP Informado.",
                                       ErrorIconAlignment.MiddleLeft)
@@ -94,8 +95,10 @@ Partial Public Class frm_Funcionario
                 Else
                     Provider_Erro(frm_Principal.ErrorProvider, txt_CEP, "",
                                   ErrorIconAlignment.MiddleLeft)
-                    Provider_Erro(frm_Principal.ErrorProvider, txt_Cidade, "",
-                                  ErrorIconAlignment.MiddleLeft)
+                    If txt_Cidade.Text <> "" Then
+                        Provider_Erro(frm_Principal.ErrorProvider, txt_Cidade, "",
+                                      ErrorIconAlignment.MiddleLeft)
+                    End If
                 End If
             End If
         Catch ex As Exception
@@ -187,6 +190,11 @@ Partial Public Class frm_Funcionario
                             Exit Sub
                         Case MsgBoxResult.Yes
                             Gravar(0)
+                            ' A save that failed leaves Salvar enabled, and the form stays open.
+                            If btn_Salvar.Enabled Then
+                                e.Cancel = True
+                                Exit Sub
+                            End If
                         Case MsgBoxResult.No
                             ' The error icons are cleared before the check below, so discarding
                             ' changes is not blocked by them.
