@@ -639,7 +639,7 @@ Partial Public Class frm_Funcionario
         ' Both properties are assigned before AbrirTelaDetalhamento, so they already hold this
         ' employee's values when the screen is shown.
         frm_FuncionariosExpediente_FeriadosFolgas.DetalhamentoFuncionario = True
-        frm_FuncionariosExpediente_FeriadosFolgas.CodigoTabelaFuncionariosExpedientes = CInt(txt_Codigo.Text)
+        If IsNumeric(txt_Codigo.Text) Then frm_FuncionariosExpediente_FeriadosFolgas.CodigoTabelaFuncionariosExpedientes = CInt(txt_Codigo.Text)
 
         AbrirTelaDetalhamento(frm_FuncionariosExpediente_FeriadosFolgas)
 
