@@ -279,7 +279,7 @@ Partial Public Class frm_Funcionario
             If IsNumeric(lbl_Cod.Text) Then
 
                 ' DefaultButton2 makes No the default, so pressing Enter does not delete.
-                If MsgBox("Confirma Exclusão do Vendedor : " & txt_Entidade.Text & "?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = MsgBoxResult.No Then Exit Sub
+                If MsgBox("Confirma Exclusão do Vendedor : " & txt_Entidade.Text & "?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = MsgBoxResult.No Then frm_Principal.st_Status.Text = "Pronto." : Exit Sub
 
                 Loading_Inicia(False)
 
@@ -288,7 +288,7 @@ Partial Public Class frm_Funcionario
             Else
 
                 ' Nothing is stored yet, so only the entry in progress is discarded.
-                If MsgBox("Cancelar Cadastro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = MsgBoxResult.No Then Exit Sub
+                If MsgBox("Cancelar Cadastro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, My.Application.Info.Title) = MsgBoxResult.No Then frm_Principal.st_Status.Text = "Pronto." : Exit Sub
 
             End If
 
