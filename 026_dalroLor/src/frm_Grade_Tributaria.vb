@@ -286,8 +286,23 @@ Public Class frm_Grade_Tributaria
                 'INICIALIZA A BARRA DE PROGESSO
                 Call Loading_Inicia(False)
 
+                If Transacao_Iniciar(Me) = False Then
+                    Exit Sub
+                End If
+
                 Call Deleta_RegTabela("TBL_GRADE_TRIBUTARIA_ITENS", "CD_GRADE", lbl_Cod.Text)
                 Call Deleta_Dados("TBL_GRADE_TRIBUTARIA", "(CD_GRADE = " & lbl_Cod.Text & ")")
+
+                ' Deleta_Dados reports a failed delete itself without raising it: a grade still
+                ' found was not deleted, and its items are put back.
+                If Verifica_Localizar(lbl_Cod.Text, "TBL_GRADE_TRIBUTARIA", "CD_GRADE") Then
+                    Call Transacao_Cancelar(Me)
+                    Exit Sub
+                End If
+
+                If Transacao_Finalizar(Me) = False Then
+                    Exit Sub
+                End If
 
             Else
                 Dim ds_resp As MsgBoxResult
@@ -303,6 +318,12 @@ Public Class frm_Grade_Tributaria
             frm_Principal.st_Status.Text = "Pronto."
 
         Catch ex As System.Exception
+
+            Try
+                Call Transacao_Cancelar(Me)
+            Catch
+            End Try
+
             Call Trata_Erros(ex.Message & vbNewLine &
                              "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 
@@ -394,6 +415,8 @@ Public Class frm_Grade_Tributaria
 
             If Codigo_Pesquisado = 0 Then Exit Sub
 
+            If lbl_Cod.Text <> CStr(Codigo_Pesquisado) Then ReDim Vetor_Dados_Anterior(0)
+
             Call Type_Cast(Me)
 
             frm_Principal.st_Status.Text = "Aguarde... Buscando Registro."
@@ -455,6 +478,7 @@ Public Class frm_Grade_Tributaria
                     Resp = MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title)
                     If Resp = vbYes Then
                         Call Gravar(Nothing)
+                        If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) Then Exit Sub
                     End If
 
                 End If
