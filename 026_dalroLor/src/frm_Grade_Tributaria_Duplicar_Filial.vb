@@ -170,19 +170,25 @@ Public Class frm_Grade_Tributaria_Duplicar_Filial
                 ' CLng turns the text into a number before it enters the SQL, e.g. "007" becomes
                 ' 7.
                 _SQL = "SELECT CD_EMPRESA, CD_FILIAL, DS_FILIAL, DS_UF, X_PAF_ECF, X_INTEGRACAO_WEBSERVICE, DS_URL_WEBSERVICE, CD_EMPRESA_MIVORIO, CD_FILIAL_MIVORIO, ISNULL(NR_EAN,0) AS NR_EAN FROM DBO.SEL_EMPRESAS_FILIAIS WHERE CD_FILIAL = " + CLng(txt_Filial.Text).ToString()
-                Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, rst_Pesquisa, _SQL)
+                Try
+                    Call Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, rst_Pesquisa, _SQL)
 
-                _SQL = String.Empty
+                    _SQL = String.Empty
 
-                ' With no match, the label, Codigo_Pesquisado and error state all keep their
-                ' previous values.
-                If rst_Pesquisa.RecordCount > 0 Then
-                    lbl_Filial.Text = rst_Pesquisa.Fields("DS_FILIAL").Value
-                    Codigo_Pesquisado = rst_Pesquisa.Fields("CD_FILIAL").Value
-                End If
-
-                rst_Pesquisa.Close()
-                rst_Pesquisa = Nothing
+                    ' A match clears an earlier error. With no match, the label is cleared and an
+                    ' error is flagged that blocks btn_Executar.
+                    If rst_Pesquisa.RecordCount > 0 Then
+                        lbl_Filial.Text = rst_Pesquisa.Fields("DS_FILIAL").Value
+                        Codigo_Pesquisado = rst_Pesquisa.Fields("CD_FILIAL").Value
+                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Filial, "", ErrorIconAlignment.MiddleLeft)
+                    Else
+                        lbl_Filial.Text = ""
+                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Filial, "Filial não Cadastrada.", ErrorIconAlignment.MiddleLeft)
+                    End If
+                Finally
+                    Fechar_Recordset(rst_Pesquisa)
+                    rst_Pesquisa = Nothing
+                End Try
 
             Else
 
