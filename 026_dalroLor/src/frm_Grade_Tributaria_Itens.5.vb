@@ -102,11 +102,11 @@ Partial Public Class frm_Grade_Tributaria_Itens
         Try
             If txt_PrICMS_Lucro.Text = Variaveis.txt_DescCampo Then Exit Sub
 
-            ' Text is compared to 0 by late-bound conversion. Non-numeric text raises an
+            ' Text is compared to 0 by late-bound conversion. Non-empty, non-numeric text raises an
             ' exception, the Catch below handles it, and Formata_Campos is then skipped. This line
             ' only ever clears the error, and only for values above 0. Zero or a negative value
             ' leaves any earlier icon in place.
-            If txt_PrICMS_Lucro.Text > 0 Then Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_PrICMS_Lucro, "", ErrorIconAlignment.MiddleLeft)
+            If txt_PrICMS_Lucro.Text <> vbNullString AndAlso txt_PrICMS_Lucro.Text > 0 Then Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_PrICMS_Lucro, "", ErrorIconAlignment.MiddleLeft)
 
             ' Every numeric field calls Formata_Campos on exit, so each change here affects all of
             ' them.
@@ -134,8 +134,8 @@ Partial Public Class frm_Grade_Tributaria_Itens
             If txt_NrMargem_Lucro.Text = Variaveis.txt_DescCampo Then Exit Sub
 
             ' This uses the same late-bound test as the Pauta field: clear the error only above 0,
-            ' and let non-numeric text fall to the Catch.
-            If txt_NrMargem_Lucro.Text > 0 Then Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_NrMargem_Lucro, "", ErrorIconAlignment.MiddleLeft)
+            ' and let non-empty, non-numeric text fall to the Catch.
+            If txt_NrMargem_Lucro.Text <> vbNullString AndAlso txt_NrMargem_Lucro.Text > 0 Then Call Procedures.Provider_Erro(frm_Principal.ErrorProvider, txt_NrMargem_Lucro, "", ErrorIconAlignment.MiddleLeft)
 
             Call Formata_Campos()
         Catch ex As Exception
