@@ -165,7 +165,7 @@ Partial Public Class frm_Grade_Tributaria_Itens
 
     Private Sub txt_CME_Simples_Remessa_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_CME_Simples_Remessa.KeyDown
         Try
-            If e.KeyCode = Variaveis.Cd_Campo_Pesq Then btn_CME_Entradas_FUF_Click(sender, e)
+            If e.KeyCode = Variaveis.Cd_Campo_Pesq Then btn_CME_Simples_Remessa_Click(sender, e)
         Catch ex As Exception
             Procedures.Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
@@ -418,10 +418,10 @@ Partial Public Class frm_Grade_Tributaria_Itens
     Private Sub txtIcmsComplementar_Validating(sender As Object, e As CancelEventArgs) Handles txtIcmsComplementar.Validating
         Try
             If txtIcmsComplementar.Text = Variaveis.txt_DescCampo Then Exit Sub
-            ' CDbl throws on empty or non-numeric text, so Formata_Campos is skipped and the error
+            ' CDbl throws on non-empty, non-numeric text, so Formata_Campos is skipped and the error
             ' goes to Trata_Erros. The error icon is cleared only for values above zero; zero or
             ' negative leaves any earlier error in place.
-            If CDbl(txtIcmsComplementar.Text) > 0 Then
+            If txtIcmsComplementar.Text <> vbNullString AndAlso CDbl(txtIcmsComplementar.Text) > 0 Then
                 Procedures.Provider_Erro(frm_Principal.ErrorProvider, txtIcmsComplementar, "", ErrorIconAlignment.MiddleLeft)
             End If
             Call Formata_Campos()
