@@ -51,7 +51,7 @@ Partial Public Class frm_Grade_Tributaria_Manutencao
             ' str_Dado is not read anywhere below.
             Dim str_Dado As String = cmb_Campos.SelectedValue.ToString()
             Grade_Atual.Indice = Convert.ToInt32(cmb_Campos.SelectedIndex.ToString())
-            Grade_Atual.Descricao = cmb_Campos.DisplayMember.ToString()
+            Grade_Atual.Descricao = cmb_Campos.Text
             Grade_Atual.Ds_Campo_Tabela = cmb_Campos.SelectedValue.ToString()
             ' pegando o nome do tipo do campo selecionado
             Grade_Atual.Tipo_De_Dado = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, "DATA_TYPE", "INFORMATION_SCHEMA.COLUMNS", "TABLE_NAME = 'TBL_GRADE_TRIBUTARIA_ITENS' AND COLUMN_NAME = '" & Grade_Atual.Ds_Campo_Tabela.Replace("'", "''") & "'")
