@@ -307,7 +307,7 @@ Partial Public Class frm_Historico_Clientes
                 ' A range error only sets the icon; e.Cancel is not set here, so focus can still
                 ' leave the field. Equal dates pass, so a start and end on the same day are
                 ' accepted.
-                If CDate(Me.txt_DtFinal.Text) < CDate(Me.txt_DtInicial.Text) Then
+                If IsDate(Me.txt_DtInicial.Text) AndAlso CDate(Me.txt_DtFinal.Text) < CDate(Me.txt_DtInicial.Text) Then
                     Call Provider_Erro(frm_Principal.ErrorProvider, Me.txt_DtFinal, "A Data Final deve ser Maior que a Data Inicial.", ErrorIconAlignment.MiddleLeft)
                 Else
                     Call Provider_Erro(frm_Principal.ErrorProvider, Me.txt_DtInicial, "", ErrorIconAlignment.MiddleLeft)
