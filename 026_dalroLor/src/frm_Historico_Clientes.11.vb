@@ -59,12 +59,18 @@ Partial Public Class frm_Historico_Clientes
                 _Filtro_Eventos = Carregar_Filtro_Eventos_Permitidos("frm_Clientes_Eventos")
 
                 If Trim(_Filtro_Eventos) <> "" Then
-                    ' The permitted-events filter is added only together with the entity filter.
-                    ' With a blank or non-numeric entity, the only condition is CD_EVENTO > 0.
+                    ' The permitted-events filter is added together with the entity filter.
+                    ' With a blank or non-numeric entity, it is added on its own.
                     _Filtro = _Filtro & " AND (CD_ENTIDADE = " & txt_Entidade.Text & ")" & " AND " & _Filtro_Eventos
                 Else
                     _Filtro = _Filtro & " AND (CD_ENTIDADE = " & txt_Entidade.Text & ")"
                 End If
+
+            Else
+
+                Dim _Filtro_Eventos As String = Carregar_Filtro_Eventos_Permitidos("frm_Clientes_Eventos")
+
+                If Trim(_Filtro_Eventos) <> "" Then _Filtro = _Filtro & " AND " & _Filtro_Eventos
 
             End If
 
@@ -100,10 +106,10 @@ Partial Public Class frm_Historico_Clientes
             Dim _Filtro = "(CD_COMPROMISSO > 0)"
             If IsNumeric(txt_Entidade.Text) Then _Filtro = _Filtro & " AND (CD_ENTIDADE =" & txt_Entidade.Text & ")"
 
-            ' The range is added only when the final date parses. Both ends are written as
+            ' The range is added only when both dates parse. Both ends are written as
             ' yyyy-MM-dd, so the server reads them the same way whatever the client's regional
             ' format is.
-            If IsDate(txt_DtFinal.Text) = True Then
+            If IsDate(txt_DtInicial.Text) AndAlso IsDate(txt_DtFinal.Text) Then
                 _Filtro = _Filtro & " AND (DT_COMPROMISSO BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
@@ -137,7 +143,7 @@ Partial Public Class frm_Historico_Clientes
             Dim _Filtro = "(CD_PEFIN > 0)"
             If IsNumeric(txt_Entidade.Text) Then _Filtro = _Filtro & " AND (CD_ENTIDADE = " & txt_Entidade.Text & ")"
 
-            If IsDate(txt_DtFinal.Text) = True Then
+            If IsDate(txt_DtInicial.Text) AndAlso IsDate(txt_DtFinal.Text) Then
                 _Filtro = _Filtro & " AND (DT_OCORRENCIA BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
@@ -412,7 +418,7 @@ Partial Public Class frm_Historico_Clientes
                 _Filtro = _Filtro & " AND " & Filtro_Filiais(txt_Filial.Text)
             End If
 
-            If IsDate(txt_DtFinal.Text) = True Then
+            If IsDate(txt_DtInicial.Text) AndAlso IsDate(txt_DtFinal.Text) Then
                 _Filtro = _Filtro & " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
@@ -451,7 +457,7 @@ Partial Public Class frm_Historico_Clientes
                 _Filtro = _Filtro & " AND " & Filtro_Filiais(txt_Filial.Text)
             End If
 
-            If IsDate(txt_DtFinal.Text) = True Then
+            If IsDate(txt_DtInicial.Text) AndAlso IsDate(txt_DtFinal.Text) Then
                 _Filtro = _Filtro & " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
