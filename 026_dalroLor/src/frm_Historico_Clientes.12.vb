@@ -37,8 +37,8 @@ Partial Public Class frm_Historico_Clientes
                     For Each row As DataGridViewRow In dgv_Contas_AReceber.Rows
 
                         ' The key joins CD_LANCAMENTO and NR_PARCELA as text, e.g. 15 and 2 give
-                        ' "152". Each key adds its saldo, interest and penalty only once.
-                        Dim contaReceber As String = $"{row.Cells("CD_LANCAMENTO").Value}{row.Cells("NR_PARCELA").Value}"
+                        ' "15|2". Each key adds its saldo, interest and penalty only once.
+                        Dim contaReceber As String = $"{row.Cells("CD_LANCAMENTO").Value}|{row.Cells("NR_PARCELA").Value}"
                         If lContaReceber.Count = 0 OrElse Not lContaReceber.Contains(contaReceber) Then
                             lContaReceber.Add(contaReceber)
 
@@ -69,7 +69,7 @@ Partial Public Class frm_Historico_Clientes
                                 .CursorLocation = CursorLocationEnum.adUseClient
                                 Sql = "SELECT CD_LANCAMENTO, NR_PARCELA, VL_SALDO " &
                                         "FROM TBL_FINANCEIRO_TITULOS_APAGAR_PARCELAS " &
-                                        "WHERE CD_LANCAMENTO = " & dgv_Contas_APagar.Rows(i).Cells("CD_LANCAMENTO_CP").Value
+                                        "WHERE CD_LANCAMENTO = " & dgv_Contas_APagar.Rows(i).Cells("CD_LANCAMENTO_CP").Value & " ORDER BY NR_PARCELA"
                                 Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rsContasParcelas, Sql)
                                 Sql = ""
                                 If .RecordCount > 0 Then
@@ -133,13 +133,13 @@ Partial Public Class frm_Historico_Clientes
                             ' update below sets it to 1, so a parcel that shows in several grid
                             ' rows adds its saldo once. A parcel that was not copied into the
                             ' temporary table adds no saldo.
-                            Sql = "SELECT CD_LANCAMENTO, NR_PARCELA, VL_SALDO FROM TMP_FINANCEIRO_CONTAS_APAGAR WHERE CD_LANCAMENTO = " & dgv_Contas_APagar.Rows(i).Cells("CD_LANCAMENTO_CP").Value & " AND NR_PARCELA = " & dgv_Contas_APagar.Rows(i).Cells("NR_PARCELA_CP").Value & " AND X_GERAR = 0"
+                            Sql = "SELECT CD_LANCAMENTO, NR_PARCELA, VL_SALDO FROM TMP_FINANCEIRO_CONTAS_APAGAR WHERE CD_LANCAMENTO = " & dgv_Contas_APagar.Rows(i).Cells("CD_LANCAMENTO_CP").Value & " AND NR_PARCELA = " & dgv_Contas_APagar.Rows(i).Cells("NR_PARCELA_CP").Value & " AND X_GERAR = 0 AND CD_USUARIO = " & Codigo_Usuario
                             Call Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, 0, rsContasAPagar, Sql)
                             Sql = ""
                             If .RecordCount > 0 Then
                                 'Soma saldo de títulos sem desconto pois com desconto estou somando mais de uma vez
                                 ValorSaldo = CDbl(ValorSaldo) + CDbl(rsContasAPagar.Fields("VL_SALDO").Value)
-                                CnBanco.Execute("UPDATE DBO.TMP_FINANCEIRO_CONTAS_APAGAR SET X_GERAR = 1 WHERE CD_LANCAMENTO = " & dgv_Contas_APagar.Rows(i).Cells("CD_LANCAMENTO_CP").Value & " AND NR_PARCELA = " & dgv_Contas_APagar.Rows(i).Cells("NR_PARCELA_CP").Value)
+                                CnBanco.Execute("UPDATE DBO.TMP_FINANCEIRO_CONTAS_APAGAR SET X_GERAR = 1 WHERE CD_LANCAMENTO = " & dgv_Contas_APagar.Rows(i).Cells("CD_LANCAMENTO_CP").Value & " AND NR_PARCELA = " & dgv_Contas_APagar.Rows(i).Cells("NR_PARCELA_CP").Value & " AND CD_USUARIO = " & Codigo_Usuario)
                             End If
                             rsContasAPagar.Close()
                             rsContasAPagar = Nothing
@@ -234,7 +234,7 @@ Partial Public Class frm_Historico_Clientes
         ' An empty code clears the description and skips the lookup.
         If txtTipoOrcamento.Text = "" Then
             lblTipoOrcamento.Text = ""
-            Call Provider_Erro(frm_Principal.ErrorProvider, txt_Entidade, "", ErrorIconAlignment.MiddleLeft)
+            Call Provider_Erro(frm_Principal.ErrorProvider, txtTipoOrcamento, "", ErrorIconAlignment.MiddleLeft)
             Exit Sub
         End If
 
