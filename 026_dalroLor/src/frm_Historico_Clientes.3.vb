@@ -86,16 +86,17 @@ Partial Public Class frm_Historico_Clientes
 
             If Trim(txt_Filial.Text) <> "" Then
                 ' Only numeric parts of the branch list are kept. For example, "1;2;x" becomes
-                ' "1;2", which gives (CD_FILIAL = 1 OR CD_FILIAL = 2).
+                ' "1;2", which gives (CD_FILIAL = 1 OR CD_FILIAL = 2). With no numeric part the
+                ' comparison is to NULL, which matches no row.
                 Dim Filiais As String = String.Join(";", txt_Filial.Text.Split(";"c).Where(Function(Parte) IsNumeric(Parte)))
+                If Filiais = "" Then Filiais = "NULL"
                 ' The outer parentheses keep the ORs from escaping the chain of ANDs.
                 Campos = Campos + " AND (CD_FILIAL = " + Replace(Filiais, ";", " OR CD_FILIAL = ") + ")"
                 CamposCheques = CamposCheques + " AND (CD_FILIAL = " + Replace(Filiais, ";", " OR CD_FILIAL = ") + ")"
             End If
 
-            ' Only the final date is tested. If the start date cannot be parsed, CDate throws and
-            ' the catch below reports it, so no search is run.
-            If IsDate(txt_DtFinal.Text) = True Then
+            ' The range is added only when both dates are valid.
+            If IsDate(txt_DtInicial.Text) = True AndAlso IsDate(txt_DtFinal.Text) = True Then
                 ' The yyyy-MM-dd text does not depend on the client's culture. BETWEEN includes
                 ' both ends of the range.
                 Campos = Campos +
@@ -206,9 +207,9 @@ Partial Public Class frm_Historico_Clientes
                 ' order, so any column added or moved has to be changed in both SELECTs. UNION
                 ' also drops rows that are identical in every column.
                 Comando = "SELECT CD_EMPRESA, CD_FILIAL, DS_ORIGEM, CD_LANCAMENTO, DS_CARTEIRA, DS_CARTEIRA_PARCELA, NR_DOCUMENTO, X_CHEQUE, DT_EMISSAO, " & _
-                    "                DS_OBS, DS_CONTA_CORRENTE,                            DT_VENCIMENTO, NR_ATRASO, ISNULL(VL_PARCELA,0) AS VL_PARCELA, 0 AS VL_JUROS_MENSAL, 0 AS VL_MULTA_MENSAL, 0 AS VL_JUROS_MENSAL, NR_PARCELA, DT_PAGAMENTO, CD_USUARIO_GEROU_REMESSA, CD_USUARIO_GEROU_BOLETO, DS_USUARIO_GEROU_REMESSA, DS_USUARIO_GEROU_BOLETO, ISNULL(VL_RECEBIDO,0) AS VL_RECEBIDO, ISNULL(DS_CONTA_CORRENTE,''), ISNULL(VL_SALDO,0) AS VL_SALDO, ISNULL(VL_JURO,0) AS VL_JURO, ISNULL(VL_DESCONTO,0) AS VL_DESCONTO, DS_GEROU_REMESSA, " & _
+                    "                DS_OBS, DS_CONTA_CORRENTE,                            DT_VENCIMENTO, NR_ATRASO, ISNULL(VL_PARCELA,0) AS VL_PARCELA, 0 AS VL_JUROS_MENSAL, 0 AS VL_MULTA_MENSAL, VL_SALDO AS VL_SALDO_JUROS, NR_PARCELA, DT_PAGAMENTO, CD_USUARIO_GEROU_REMESSA, CD_USUARIO_GEROU_BOLETO, DS_USUARIO_GEROU_REMESSA, DS_USUARIO_GEROU_BOLETO, ISNULL(VL_RECEBIDO,0) AS VL_RECEBIDO, ISNULL(DS_CONTA_CORRENTE,''), ISNULL(VL_SALDO,0) AS VL_SALDO, ISNULL(VL_JURO,0) AS VL_JURO, ISNULL(VL_DESCONTO,0) AS VL_DESCONTO, DS_GEROU_REMESSA, " & _
                     "         DS_CONVENIO        ,  CASE WHEN SEL_FINANCEIRO_TITULOS_ARECEBER_PESQUISA.X_DEVOLVIDO = 1 THEN 'SIM' ELSE 'NAO' END AS X_DEVOLVIDO, DS_OBS_BAIXA,       NR_NUMERO_NFSE, NR_NOSSO_NUMERO FROM DBO.SEL_FINANCEIRO_TITULOS_ARECEBER_PESQUISA                     WHERE (" + Campos + ") UNION " & vbCrLf & _
-                    "SELECT CD_EMPRESA, CD_FILIAL, DS_ORIGEM, CD_LANCAMENTO, DS_CARTEIRA, DS_CARTEIRA_PARCELA, NR_DOCUMENTO, X_CHEQUE, DT_EMISSAO, DS_REFERENTE AS DS_OBS, DS_CONTA_CORRENTE_BAIXA AS DS_CONTA_CORRENTE, DT_VENCIMENTO, NR_ATRASO, ISNULL(VL_PARCELA,0) AS VL_PARCELA, 0 AS VL_JUROS_MENSAL, 0 AS VL_MULTA_MENSAL, 0 AS VL_JUROS_MENSAL, NR_PARCELA, DT_PAGAMENTO, CD_USUARIO_GEROU_REMESSA, CD_USUARIO_GEROU_BOLETO, DS_USUARIO_GEROU_REMESSA, DS_USUARIO_GEROU_BOLETO, ISNULL(VL_RECEBIDO,0) AS VL_RECEBIDO, ''     AS DS_CONTA_CORRENTE,  ISNULL(VL_SALDO,0) AS VL_SALDO, ISNULL(VL_JURO,0) AS VL_JURO, ISNULL(VL_DESCONTO,0) AS VL_DESCONTO, 'NÃO' AS DS_GEROU_REMESSA, '' AS DS_CONVENIO  , 'NAO' AS X_DEVOLVIDO, " & _
+                    "SELECT CD_EMPRESA, CD_FILIAL, DS_ORIGEM, CD_LANCAMENTO, DS_CARTEIRA, DS_CARTEIRA_PARCELA, NR_DOCUMENTO, X_CHEQUE, DT_EMISSAO, DS_REFERENTE AS DS_OBS, DS_CONTA_CORRENTE_BAIXA AS DS_CONTA_CORRENTE, DT_VENCIMENTO, NR_ATRASO, ISNULL(VL_PARCELA,0) AS VL_PARCELA, 0 AS VL_JUROS_MENSAL, 0 AS VL_MULTA_MENSAL, VL_SALDO AS VL_SALDO_JUROS, NR_PARCELA, DT_PAGAMENTO, CD_USUARIO_GEROU_REMESSA, CD_USUARIO_GEROU_BOLETO, DS_USUARIO_GEROU_REMESSA, DS_USUARIO_GEROU_BOLETO, ISNULL(VL_RECEBIDO,0) AS VL_RECEBIDO, ''     AS DS_CONTA_CORRENTE,  ISNULL(VL_SALDO,0) AS VL_SALDO, ISNULL(VL_JURO,0) AS VL_JURO, ISNULL(VL_DESCONTO,0) AS VL_DESCONTO, 'NÃO' AS DS_GEROU_REMESSA, '' AS DS_CONVENIO  , 'NAO' AS X_DEVOLVIDO, " & _
                     "                                                                                        DS_OBS_BAIXA, '' AS NR_NUMERO_NFSE, NR_NOSSO_NUMERO FROM DBO.SEL_FINANCEIRO_CHEQUES_RECEBIDOS_PESQUISA_HISTORICO_CLIENTES WHERE (" + CamposCheques + ")"
             End If
 
@@ -279,10 +280,11 @@ Partial Public Class frm_Historico_Clientes
 
             If Trim(txt_Filial.Text) <> "" Then
                 Dim Filiais As String = String.Join(";", txt_Filial.Text.Split(";"c).Where(Function(Parte) IsNumeric(Parte)))
+                If Filiais = "" Then Filiais = "NULL"
                 Campos = Campos + " AND (CD_FILIAL = " + Replace(Filiais, ";", " OR CD_FILIAL = ") + ")"
             End If
 
-            If IsDate(txt_DtFinal.Text) = True Then
+            If IsDate(txt_DtInicial.Text) = True AndAlso IsDate(txt_DtFinal.Text) = True Then
                 Campos = Campos +
                          " AND (DT_EMISSAO BETWEEN " +
                          "CONVERT(DATETIME, '" +
