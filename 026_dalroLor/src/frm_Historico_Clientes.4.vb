@@ -53,8 +53,8 @@ Partial Public Class frm_Historico_Clientes
                 ' return.
                 Ts_Condicao = Ts_Condicao & " AND (" & Get_Condicao_Filial() & ")"
             End If
-            If IsDate(txt_DtFinal.Text) = True Then
-                ' The range is applied only when the final date parses. Both bounds are formatted
+            If IsDate(txt_DtInicial.Text) = True AndAlso IsDate(txt_DtFinal.Text) = True Then
+                ' The range is applied only when both dates parse. Both bounds are formatted
                 ' as yyyy-MM-dd so the day/month order does not depend on the workstation locale.
                 ' Both bounds are midnight, so a row with a time later on the final day falls
                 ' outside BETWEEN.
@@ -115,10 +115,10 @@ Partial Public Class frm_Historico_Clientes
 
                 St_Sql = String.Empty
 
-                ' The status returns to ready only when rows were found. An empty result leaves
-                ' the waiting message in place.
-                frm_Principal.st_Status.Text = "Pronto."
             End If
+
+            ' The status returns to ready whether or not rows were found.
+            frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
             ' The failing method's name is added to the message so the error report shows which
             ' list failed.
@@ -148,7 +148,7 @@ Partial Public Class frm_Historico_Clientes
                 Ts_Condicao = Ts_Condicao & " AND (" & Get_Condicao_Filial() & ")"
             End If
 
-            If IsDate(txt_DtFinal.Text) = True Then
+            If IsDate(txt_DtInicial.Text) = True AndAlso IsDate(txt_DtFinal.Text) = True Then
                 Ts_Condicao = Ts_Condicao & " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" + Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") + "', 102) AND CONVERT(DATETIME, '" + Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") + "', 102))"
             End If
 
@@ -196,9 +196,9 @@ Partial Public Class frm_Historico_Clientes
 
                 St_Sql = String.Empty
 
-                frm_Principal.st_Status.Text = "Pronto."
             End If
 
+            frm_Principal.st_Status.Text = "Pronto."
         Catch ex As Exception
             Trata_Erros(ex.Message + vbNewLine + "Natureza do Evento: " + System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
@@ -226,7 +226,7 @@ Partial Public Class frm_Historico_Clientes
             If Trim(txt_Filial.Text) <> "" Then
                 Ts_Condicao = Ts_Condicao & " AND (" & Get_Condicao_Filial() & ")"
             End If
-            If IsDate(txt_DtFinal.Text) = True Then
+            If IsDate(txt_DtInicial.Text) = True AndAlso IsDate(txt_DtFinal.Text) = True Then
                 Ts_Condicao = Ts_Condicao & " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" + Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") + "', 102) AND CONVERT(DATETIME, '" + Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") + "', 102))"
             End If
 
@@ -269,7 +269,7 @@ Partial Public Class frm_Historico_Clientes
             If Trim(txt_Filial.Text) <> "" Then
                 Ts_Condicao = Ts_Condicao & " AND (" & Get_Condicao_Filial() & ")"
             End If
-            If IsDate(txt_DtFinal.Text) = True Then
+            If IsDate(txt_DtInicial.Text) = True AndAlso IsDate(txt_DtFinal.Text) = True Then
                 Ts_Condicao = Ts_Condicao & " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" + Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") + "', 102) AND CONVERT(DATETIME, '" + Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") + "', 102))"
             End If
 
@@ -342,7 +342,7 @@ Partial Public Class frm_Historico_Clientes
             If Trim(txt_Filial.Text) <> "" Then
                 Ts_Condicao = Ts_Condicao & " AND (" & Get_Condicao_Filial() & ")"
             End If
-            If IsDate(txt_DtFinal.Text) = True Then
+            If IsDate(txt_DtInicial.Text) = True AndAlso IsDate(txt_DtFinal.Text) = True Then
                 Ts_Condicao = Ts_Condicao & " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" + Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") + "', 102) AND CONVERT(DATETIME, '" + Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") + "', 102))"
             End If
 
@@ -380,7 +380,7 @@ Partial Public Class frm_Historico_Clientes
             If Trim(txt_Filial.Text) <> "" Then
                 Ts_Condicao = Ts_Condicao & " AND (" & Get_Condicao_Filial() & ")"
             End If
-            If IsDate(txt_DtFinal.Text) = True Then
+            If IsDate(txt_DtInicial.Text) = True AndAlso IsDate(txt_DtFinal.Text) = True Then
                 Ts_Condicao = Ts_Condicao & " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" + Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") + "', 102) AND CONVERT(DATETIME, '" + Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") + "', 102))"
             End If
 
@@ -424,7 +424,7 @@ Partial Public Class frm_Historico_Clientes
             If Trim(txt_Filial.Text) <> "" Then
                 Ts_Condicao = Ts_Condicao & " AND (" & Get_Condicao_Filial() & ")"
             End If
-            If IsDate(txt_DtFinal.Text) = True Then
+            If IsDate(txt_DtInicial.Text) = True AndAlso IsDate(txt_DtFinal.Text) = True Then
                 ' The filter uses DT_LANCAMENTO rather than its alias, because SQL evaluates WHERE
                 ' before SELECT aliases exist.
                 Ts_Condicao = Ts_Condicao & " AND (DT_LANCAMENTO BETWEEN CONVERT(DATETIME, '" + Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") + "', 102) AND CONVERT(DATETIME, '" + Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") + "', 102))"
