@@ -38,9 +38,8 @@ Partial Public Class frm_Historico_Clientes
             End If
 
             ' DATA FINAL
-            If IsDate(txt_DtFinal.Text) Then
-                ' The range is added only when the final date is valid. If the initial date is not
-                ' a valid date, CDate throws and the search ends in the Catch. Both dates are
+            If IsDate(txt_DtInicial.Text) AndAlso IsDate(txt_DtFinal.Text) Then
+                ' The range is added only when both dates are valid. Both dates are
                 ' written as yyyy-MM-dd, so the SQL text does not depend on the client's regional
                 ' date format. Both bounds are midnight of their day, and BETWEEN includes both
                 ' ends.
@@ -165,7 +164,7 @@ Partial Public Class frm_Historico_Clientes
             End If
 
             ' DATA FINAL
-            If IsDate(txt_DtFinal.Text) Then
+            If IsDate(txt_DtInicial.Text) AndAlso IsDate(txt_DtFinal.Text) Then
                 strFiltro = strFiltro & " AND (DT_LANCAMENTO BETWEEN " & _
                 "CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102)" & " AND " & _
                 "CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
@@ -239,7 +238,7 @@ Partial Public Class frm_Historico_Clientes
             End If
 
             ' DATA FINAL
-            If IsDate(txt_DtFinal.Text) Then
+            If IsDate(txt_DtInicial.Text) AndAlso IsDate(txt_DtFinal.Text) Then
                 ' Invoices are filtered by DT_EMISSAO, not DT_LANCAMENTO.
                 strFiltro = strFiltro & " AND (DT_EMISSAO BETWEEN " & _
                 "CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102)" & " AND " & _
@@ -280,10 +279,6 @@ Partial Public Class frm_Historico_Clientes
             Dim ds As New DataSet
             Dim bs As New BindingSource
 
-            If Not dgv_Total_NotasEmitidas.RowCount > 0 Then
-                Exit Sub
-            End If
-
             ' The same query is loaded a second time into a separate DataSet, so the sum row added
             ' below never appears in the main invoice grid.
             Call Set_Data_Pesquisa(strSql, ds, "SEL_NOTAS_EMITIDAS", 0)
@@ -294,6 +289,9 @@ Partial Public Class frm_Historico_Clientes
 
 
             dgv_Total_NotasEmitidas.DataSource = bs
+            If Not dgv_Total_NotasEmitidas.RowCount > 0 Then
+                Exit Sub
+            End If
 
             Dim dtt As DataTable
             Dim drs As DataRow
@@ -342,6 +340,10 @@ Partial Public Class frm_Historico_Clientes
 
             strFiltro = "(CD_NOTA > 0)"
 
+            If Not Variaveis.Codigo_Usuario = 0 Then
+                strFiltro = strFiltro & " AND (CD_EMPRESA = " & Variaveis.Codigo_Empresa & ")"
+            End If
+
             ' CLIENTE / FORNECEDOR
             If IsNumeric(txt_Entidade.Text) Then
                 strFiltro = strFiltro & " AND (CD_ENTIDADE = " & txt_Entidade.Text & ")"
@@ -358,7 +360,7 @@ Partial Public Class frm_Historico_Clientes
             End If
 
             ' DATA FINAL
-            If IsDate(txt_DtFinal.Text) Then
+            If IsDate(txt_DtInicial.Text) AndAlso IsDate(txt_DtFinal.Text) Then
                 strFiltro = strFiltro & " AND (DT_EMISSAO BETWEEN " & _
                 "CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102)" & " AND " & _
                 "CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
@@ -422,7 +424,7 @@ Partial Public Class frm_Historico_Clientes
             End If
 
             ' DATA FINAL
-            If IsDate(txt_DtFinal.Text) Then
+            If IsDate(txt_DtInicial.Text) AndAlso IsDate(txt_DtFinal.Text) Then
                 strFiltro = strFiltro & " AND (DT_EMISSAO BETWEEN " & _
                 "CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102)" & " AND " & _
                 "CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
@@ -537,7 +539,7 @@ Partial Public Class frm_Historico_Clientes
             End If
 
             ' DATA FINAL
-            If IsDate(txt_DtFinal.Text) Then
+            If IsDate(txt_DtInicial.Text) AndAlso IsDate(txt_DtFinal.Text) Then
                 strFiltro = strFiltro & " AND (DT_EMISSAO BETWEEN " & _
                 "CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102)" & " AND " & _
                 "CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
