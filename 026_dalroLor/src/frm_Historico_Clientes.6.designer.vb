@@ -234,7 +234,7 @@ Partial Class frm_Historico_Clientes
         'DataGridViewTextBoxColumn70
         '
         Me.DataGridViewTextBoxColumn70.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
-        Me.DataGridViewTextBoxColumn70.DataPropertyName = "DS_SERVICO_REQUISICAO_SERVICOS"
+        Me.DataGridViewTextBoxColumn70.DataPropertyName = "DS_SERVICO"
         Me.DataGridViewTextBoxColumn70.HeaderText = "Serviço"
         Me.DataGridViewTextBoxColumn70.Name = "DataGridViewTextBoxColumn70"
         '
