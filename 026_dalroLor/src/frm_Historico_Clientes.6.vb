@@ -52,7 +52,7 @@ Partial Public Class frm_Historico_Clientes
             If Trim(txt_Filial.Text) <> "" Then
                 Filtro = Filtro & " AND (CD_FILIAL = " & Montar_Filtro_Filiais(txt_Filial.Text) & ")"
             End If
-            If IsDate(txt_DtFinal.Text) Then
+            If IsDate(txt_DtInicial.Text) AndAlso IsDate(txt_DtFinal.Text) Then
                 Filtro = Filtro & " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
@@ -98,10 +98,10 @@ Partial Public Class frm_Historico_Clientes
                     End If
 
                     WsqlString = String.Empty
-
-                    frm_Principal.st_Status.Text = "Pronto."
                 End If
             End With
+
+            frm_Principal.st_Status.Text = "Pronto."
 
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine &
@@ -132,7 +132,7 @@ Partial Public Class frm_Historico_Clientes
             If Trim(txt_Filial.Text) <> "" Then
                 Filtro = Filtro & " AND (CD_FILIAL = " & Montar_Filtro_Filiais(txt_Filial.Text) & ")"
             End If
-            If IsDate(txt_DtFinal.Text) Then
+            If IsDate(txt_DtInicial.Text) AndAlso IsDate(txt_DtFinal.Text) Then
                 Filtro = Filtro & " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
             Dim rs_dtl As ADODB.Recordset = New ADODB.Recordset
@@ -176,7 +176,7 @@ Partial Public Class frm_Historico_Clientes
             If Trim(txt_Filial.Text) <> "" Then
                 Filtro = Filtro & " AND (CD_FILIAL = " & Montar_Filtro_Filiais(txt_Filial.Text) & ")"
             End If
-            If IsDate(txt_DtFinal.Text) Then
+            If IsDate(txt_DtInicial.Text) AndAlso IsDate(txt_DtFinal.Text) Then
                 Filtro = Filtro & " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
             Dim rs_dtl As ADODB.Recordset = New ADODB.Recordset
@@ -255,7 +255,7 @@ Partial Public Class frm_Historico_Clientes
             If Trim(txt_Filial.Text) <> "" Then
                 Filtro = Filtro & " AND (CD_FILIAL = " & Montar_Filtro_Filiais(txt_Filial.Text) & ")"
             End If
-            If IsDate(txt_DtFinal.Text) Then
+            If IsDate(txt_DtInicial.Text) AndAlso IsDate(txt_DtFinal.Text) Then
                 Filtro = Filtro & " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
@@ -296,10 +296,10 @@ Partial Public Class frm_Historico_Clientes
                     dgv_Total_Requisicao.FirstDisplayedScrollingRowIndex = dgv_Total_Requisicao.RowCount - 1
 
                     WsqlString = String.Empty
-
-                    frm_Principal.st_Status.Text = "Pronto."
                 End If
             End With
+
+            frm_Principal.st_Status.Text = "Pronto."
 
         Catch ex As Exception
             Trata_Erros(ex.Message & vbNewLine &
@@ -325,7 +325,7 @@ Partial Public Class frm_Historico_Clientes
             If Trim(txt_Filial.Text) <> "" Then
                 Filtro = Filtro & " AND (CD_FILIAL = " & Montar_Filtro_Filiais(txt_Filial.Text) & ")"
             End If
-            If IsDate(txt_DtFinal.Text) Then
+            If IsDate(txt_DtInicial.Text) AndAlso IsDate(txt_DtFinal.Text) Then
                 Filtro = Filtro & " AND (DT_ENTRADA BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
@@ -368,7 +368,7 @@ Partial Public Class frm_Historico_Clientes
             If Trim(txt_Filial.Text) <> "" Then
                 Filtro = Filtro & " AND (CD_FILIAL = " & Montar_Filtro_Filiais(txt_Filial.Text) & ")"
             End If
-            If IsDate(txt_DtFinal.Text) Then
+            If IsDate(txt_DtInicial.Text) AndAlso IsDate(txt_DtFinal.Text) Then
                 Filtro = Filtro & " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
@@ -410,7 +410,7 @@ Partial Public Class frm_Historico_Clientes
             If Trim(txt_Filial.Text) <> "" Then
                 Filtro = Filtro & " AND (CD_FILIAL = " & Montar_Filtro_Filiais(txt_Filial.Text) & ")"
             End If
-            If IsDate(txt_DtFinal.Text) Then
+            If IsDate(txt_DtInicial.Text) AndAlso IsDate(txt_DtFinal.Text) Then
                 Filtro = Filtro & " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
@@ -448,6 +448,8 @@ Partial Public Class frm_Historico_Clientes
             End If
         Next
 
+        ' With no usable code the comparison is to NULL, which matches no row, so the SQL stays valid.
+        If codigos.Count = 0 Then codigos.Add("NULL")
         Return Join(codigos.ToArray(), " OR CD_FILIAL = ")
     End Function
 
