@@ -26,7 +26,7 @@ Partial Public Class frm_Historico_Clientes
             End If
 
             If IsNumeric(txt_Entidade.Text) = True Then
-                SQL = SQL + " AND (CD_ENTIDADE = " & txt_Entidade.Text & ")"
+                SQL = SQL + " AND (CD_ENTIDADE = " & CLng(txt_Entidade.Text).ToString() & ")"
             End If
 
             If Microsoft.VisualBasic.Trim(txt_Filial.Text) <> "" Then
@@ -37,17 +37,18 @@ Partial Public Class frm_Historico_Clientes
                     If IsNumeric(Item_Filial) Then Lista_Filiais.Add(CLng(Item_Filial).ToString())
                 Next
                 ' The OR chain is wrapped in its own parentheses so it stays grouped inside the
-                ' AND conditions. For example, "1;3" gives "(CD_FILIAL = 1 OR CD_FILIAL = 3)".
+                ' AND conditions. For example, "1;3" gives "(CD_FILIAL = 1 OR CD_FILIAL = 3)". With no
+                ' numeric entry the comparison is to NULL, which matches no row.
+                If Lista_Filiais.Count = 0 Then Lista_Filiais.Add("NULL")
                 SQL = SQL + " AND (CD_FILIAL = " & String.Join(" OR CD_FILIAL = ", Lista_Filiais) & ")"
             End If
 
-            ' Only the final date decides whether this filter is applied. The start date is still
-            ' converted with CDate, so an invalid start date throws and the error goes to
-            ' Trata_Erros.
-            If IsDate(txt_DtFinal.Text) Then
+            ' The date filter is applied only when both the start and the final date are valid.
+            If IsDate(txt_DtInicial.Text) AndAlso IsDate(txt_DtFinal.Text) Then
                 ' Formatting as yyyy-MM-dd keeps the literal independent of the machine's regional
-                ' date settings. Both ends are sent without a time part.
-                SQL = SQL + " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND " & "CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
+                ' date settings. The upper bound is the day after the final date, so rows with a
+                ' time part on the final day are included.
+                SQL = SQL + " AND (DT_EMISSAO >= CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND " & "DT_EMISSAO < DATEADD(DAY, 1, CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102)))"
             End If
 
             Dim RsTemp As New ADODB.Recordset
@@ -107,7 +108,7 @@ Partial Public Class frm_Historico_Clientes
             End If
 
             If IsNumeric(txt_Entidade.Text) = True Then
-                SQL = SQL + " AND (CD_CLIENTE = " & txt_Entidade.Text & ")"
+                SQL = SQL + " AND (CD_CLIENTE = " & CLng(txt_Entidade.Text).ToString() & ")"
             End If
 
             If Microsoft.VisualBasic.Trim(txt_Filial.Text) <> "" Then
@@ -115,11 +116,12 @@ Partial Public Class frm_Historico_Clientes
                 For Each Item_Filial As String In Split(txt_Filial.Text, ";")
                     If IsNumeric(Item_Filial) Then Lista_Filiais.Add(CLng(Item_Filial).ToString())
                 Next
+                If Lista_Filiais.Count = 0 Then Lista_Filiais.Add("NULL")
                 SQL = SQL + " AND (CD_FILIAL = " & String.Join(" OR CD_FILIAL = ", Lista_Filiais) & ")"
             End If
 
-            If IsDate(txt_DtFinal.Text) Then
-                SQL = SQL + " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND " & "CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
+            If IsDate(txt_DtInicial.Text) AndAlso IsDate(txt_DtFinal.Text) Then
+                SQL = SQL + " AND (DT_EMISSAO >= CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND " & "DT_EMISSAO < DATEADD(DAY, 1, CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102)))"
             End If
 
             Dim RsTemp As New ADODB.Recordset
@@ -177,11 +179,11 @@ Partial Public Class frm_Historico_Clientes
             Dim SQL As String = "(CD_CONTRATO > 0)"
 
             If IsNumeric(txt_Entidade.Text) = True Then
-                SQL = SQL + " AND (CD_ENTIDADE = " & txt_Entidade.Text & ")"
+                SQL = SQL + " AND (CD_ENTIDADE = " & CLng(txt_Entidade.Text).ToString() & ")"
             End If
 
-            If IsDate(txt_DtFinal.Text) Then
-                SQL = SQL + " AND (DT_INICIO BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND " & "CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
+            If IsDate(txt_DtInicial.Text) AndAlso IsDate(txt_DtFinal.Text) Then
+                SQL = SQL + " AND (DT_INICIO >= CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND " & "DT_INICIO < DATEADD(DAY, 1, CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102)))"
             End If
 
             Dim RsTemp As New ADODB.Recordset
@@ -248,15 +250,16 @@ Partial Public Class frm_Historico_Clientes
                 For Each Item_Filial As String In Split(txt_Filial.Text, ";")
                     If IsNumeric(Item_Filial) Then Lista_Filiais.Add(CLng(Item_Filial).ToString())
                 Next
+                If Lista_Filiais.Count = 0 Then Lista_Filiais.Add("NULL")
                 SQL = SQL + " AND (CD_FILIAL = " & String.Join(" OR CD_FILIAL = ", Lista_Filiais) & ")"
             End If
 
             If IsNumeric(txt_Entidade.Text) = True Then
-                SQL = SQL + " AND (CD_ENTIDADE = " & txt_Entidade.Text & ")"
+                SQL = SQL + " AND (CD_ENTIDADE = " & CLng(txt_Entidade.Text).ToString() & ")"
             End If
 
-            If IsDate(txt_DtFinal.Text) Then
-                SQL = SQL + " AND (DT_LANCAMENTO BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND " & "CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
+            If IsDate(txt_DtInicial.Text) AndAlso IsDate(txt_DtFinal.Text) Then
+                SQL = SQL + " AND (DT_LANCAMENTO >= CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND " & "DT_LANCAMENTO < DATEADD(DAY, 1, CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102)))"
             End If
 
             Dim RsTemp As New ADODB.Recordset
