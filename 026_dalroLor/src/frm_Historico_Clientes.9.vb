@@ -120,8 +120,8 @@ Partial Public Class frm_Historico_Clientes
                     Me.lbl_Entidade.Text = frm_Busca_Requisicao_Pendentes.dgv_Pesquisa.CurrentRow.Cells("DS_ENTIDADE").Value
 
                 Case "frm_Financeiro_Boletos_Arquivo_Remessa"
-                    Me.txt_Entidade.Text = frm_Financeiro_DDA_Arquivo_Remessa.dgv_Titulos.CurrentRow.Cells("CD_ENTIDADE").Value
-                    Me.lbl_Entidade.Text = frm_Financeiro_DDA_Arquivo_Remessa.dgv_Titulos.CurrentRow.Cells("DS_ENTIDADE").Value
+                    Me.txt_Entidade.Text = frm_Financeiro_Boletos_Arquivo_Remessa.dgv_Titulos.CurrentRow.Cells("CD_ENTIDADE").Value
+                    Me.lbl_Entidade.Text = frm_Financeiro_Boletos_Arquivo_Remessa.dgv_Titulos.CurrentRow.Cells("DS_ENTIDADE").Value
 
                 Case "frm_Busca_Ordem_Servico_Pendentes"
                     Me.txt_Entidade.Text = frm_Busca_Ordem_Servico_Pendentes.dgv_Pesquisa.CurrentRow.Cells("CD_CLIENTE").Value
