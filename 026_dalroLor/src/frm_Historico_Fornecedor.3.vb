@@ -190,9 +190,9 @@ Partial Public Class frm_Historico_Fornecedor
             If IsNumeric(txt_Entidade.Text) Then Sql = Sql & " AND (CD_FORNECEDOR =" & txt_Entidade.Text & ")"
             If Trim(txt_Filial.Text) <> "" Then Sql = Sql & " AND (CD_FILIAL = " & Filtro_Filial(txt_Filial.Text) & ")"
 
-            If IsDate(txt_DtFinal.Text) Then
-                ' Only txt_DtFinal is checked. txt_DtInicial must also hold a date, or CDate
-                ' throws and the error goes to Trata_Erros with no search run.
+            If IsDate(txt_DtInicial.Text) And IsDate(txt_DtFinal.Text) Then
+                ' Both txt_DtInicial and txt_DtFinal must hold a date for the range to apply.
+                ' Otherwise no date filter is added.
                 Sql = Sql & " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND " &
                                 "CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
@@ -235,7 +235,7 @@ Partial Public Class frm_Historico_Fornecedor
             If IsNumeric(txt_Entidade.Text) Then Sql = Sql & " AND (CD_ENTIDADE =" & txt_Entidade.Text & ")"
             If Trim(txt_Filial.Text) <> "" Then Sql = Sql & " AND (CD_FILIAL = " & Filtro_Filial(txt_Filial.Text) & ")"
 
-            If IsDate(txt_DtFinal.Text) Then
+            If IsDate(txt_DtInicial.Text) AndAlso IsDate(txt_DtFinal.Text) Then
                 Sql = Sql & " AND (DT_EMISSAO BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND " &
                                 "CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
@@ -313,7 +313,7 @@ Partial Public Class frm_Historico_Fornecedor
             End If
             If Trim(txt_Filial.Text) <> "" Then Sql = Sql & " AND (CD_FILIAL = " & Filtro_Filial(txt_Filial.Text) & ")"
 
-            If IsDate(txt_DtFinal.Text) Then
+            If IsDate(txt_DtInicial.Text) AndAlso IsDate(txt_DtFinal.Text) Then
                 ' Style 23 renders DT_CADASTRO as yyyy-mm-dd text, and the bounds use the same
                 ' layout. String order therefore equals date order, and the time of day is
                 ' dropped, so the whole final day is included.
@@ -358,7 +358,7 @@ Partial Public Class frm_Historico_Fornecedor
             End If
             If Trim(txt_Filial.Text) <> "" Then Sql = Sql & " AND (CD_FILIAL = " & Filtro_Filial(txt_Filial.Text) & ")"
             If IsNumeric(txt_Entidade.Text) Then Sql = Sql & " AND (CD_FORNECEDOR =" & txt_Entidade.Text & ")"
-            If IsDate(txt_DtFinal.Text) Then
+            If IsDate(txt_DtInicial.Text) AndAlso IsDate(txt_DtFinal.Text) Then
                 Sql = Sql & " AND (CONVERT(VARCHAR, DT_CADASTRO, 23) BETWEEN CONVERT(VARCHAR, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND " &
                                 "CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
