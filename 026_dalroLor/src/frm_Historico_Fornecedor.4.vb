@@ -33,12 +33,11 @@ Partial Public Class frm_Historico_Fornecedor
             If IsNumeric(txt_Entidade.Text) Then
                 Comando = Comando & " AND (CD_ENTIDADE =" & txt_Entidade.Text & ")"
             End If
-            If IsDate(txt_DtFinal.Text) Then
+            If IsDate(txt_DtInicial.Text) AndAlso IsDate(txt_DtFinal.Text) Then
                 ' DT_CADASTRO is cut to its date with style 23 (yyyy-mm-dd) and compared as text
                 ' against yyyy-MM-dd bounds. This ordering works because both sides use the same
-                ' zero-padded layout. Time of day is ignored, so both end days are included. Only
-                ' the final date is tested here; txt_DtInicial_Validating fills or clears the
-                ' final date whenever the initial one changes.
+                ' zero-padded layout. Time of day is ignored, so both end days are included. Both
+                ' dates must be valid for the date filter to apply.
                 Comando = Comando & " AND (CONVERT(VARCHAR, DT_CADASTRO, 23) BETWEEN CONVERT(VARCHAR, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
             Dim TbGrid As ADODB.Recordset = New ADODB.Recordset
@@ -238,16 +237,19 @@ Partial Public Class frm_Historico_Fornecedor
                 Comando = String.Empty
                 ' RecordCount is reliable here because the cursor is client-side. A server-side
                 ' cursor can report -1 instead of a count.
-                If TbGeral.RecordCount = 0 Then
-                    Provider_Erro(frm_Principal.ErrorProvider, txt_Entidade, "Nenhuma Entidade com este Código.", ErrorIconAlignment.MiddleLeft)
-                    ' Cancelling keeps focus in the box until a known code is entered or the text
-                    ' is made non-numeric.
-                    e.Cancel = True
-                Else
-                    lbl_Entidade.Text = TbGeral.Fields("DS_ENTIDADE").Value
-                    Provider_Erro(frm_Principal.ErrorProvider, txt_Entidade, "", ErrorIconAlignment.MiddleLeft)
-                End If
-                TbGeral.Close() : TbGeral = Nothing
+                Try
+                    If TbGeral.RecordCount = 0 Then
+                        Provider_Erro(frm_Principal.ErrorProvider, txt_Entidade, "Nenhuma Entidade com este Código.", ErrorIconAlignment.MiddleLeft)
+                        ' Cancelling keeps focus in the box until a known code is entered or the text
+                        ' is made non-numeric.
+                        e.Cancel = True
+                    Else
+                        lbl_Entidade.Text = TbGeral.Fields("DS_ENTIDADE").Value
+                        Provider_Erro(frm_Principal.ErrorProvider, txt_Entidade, "", ErrorIconAlignment.MiddleLeft)
+                    End If
+                Finally
+                    Fechar_Recordset(TbGeral) : TbGeral = Nothing
+                End Try
             Else
                 ' Non-numeric text, including empty, clears the shown name and any error icon.
                 lbl_Entidade.Text = ""
@@ -276,7 +278,7 @@ Partial Public Class frm_Historico_Fornecedor
                     frm_Chamou = Me.Name & "_Contas_AReceber"
                 Case "Contas a Pagar"
                     frm_Chamou = Me.Name & "_Contas_APagar"
-                Case "Contas a Transferências"
+                Case "Transferências"
                     frm_Chamou = Me.Name & "_Transferencia"
             End Select
         Catch ex As Exception
