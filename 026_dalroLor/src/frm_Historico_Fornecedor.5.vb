@@ -13,7 +13,7 @@ Partial Public Class frm_Historico_Fornecedor
                 If Not Format_Data(Me.txt_DtFinal, Me.txt_DtFinal.Text) Then e.Cancel = True : Exit Sub
 
                 '... testar informações dos campos para evitar erro de execução
-                If CDate(Me.txt_DtFinal.Text) < CDate(Me.txt_DtInicial.Text) Then
+                If IsDate(Me.txt_DtInicial.Text) AndAlso CDate(Me.txt_DtFinal.Text) < CDate(Me.txt_DtInicial.Text) Then
                     Call Provider_Erro(frm_Principal.ErrorProvider, Me.txt_DtFinal, "A Data Final deve ser Maior que a Data Inicial.", ErrorIconAlignment.MiddleLeft)
 
                 Else
@@ -176,9 +176,8 @@ Partial Public Class frm_Historico_Fornecedor
                 _WHR_Centro_Resultado = _WHR_Centro_Resultado & " AND (CD_ENTIDADE = " & txt_Entidade.Text & ")"
             End If
 
-            If IsDate(txt_DtFinal.Text) Then '... pesquisar entre duas datas
-                ' The range applies only when the end date is a valid date. The start date goes
-                ' through CDate, so an invalid start date throws and is reported by Trata_Erros.
+            If IsDate(txt_DtInicial.Text) AndAlso IsDate(txt_DtFinal.Text) Then '... pesquisar entre duas datas
+                ' The range applies only when both dates are valid.
                 ' Both bounds are midnight, so BETWEEN covers the final day only for values stored
                 ' without a time of day.
                 _WHR_Centro_Resultado = _WHR_Centro_Resultado & " AND (DT_LANCAMENTO BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
@@ -242,7 +241,7 @@ Partial Public Class frm_Historico_Fornecedor
                 _WHR_ = _WHR_ & " AND (CD_FILIAL = " & Replace(txt_Filial.Text, ";", " OR CD_FILIAL = ") & ")"
             End If
 
-            If IsDate(txt_DtFinal.Text) Then '... pesquisar entre duas datas
+            If IsDate(txt_DtInicial.Text) AndAlso IsDate(txt_DtFinal.Text) Then '... pesquisar entre duas datas
                 _WHR_ = _WHR_ & " AND (" & "DT_TRANSFERENCIA BETWEEN CONVERT(DATETIME, '" & Format(CDate(txt_DtInicial.Text), "yyyy-MM-dd") & "', 102) AND CONVERT(DATETIME, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
@@ -313,9 +312,9 @@ Partial Public Class frm_Historico_Fornecedor
 
                 _SQL_Txt = String.Empty
 
-                frm_Principal.st_Status.Text = "Pronto."
-
             End If
+
+            frm_Principal.st_Status.Text = "Pronto."
 
         Catch ex As Exception
             Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
