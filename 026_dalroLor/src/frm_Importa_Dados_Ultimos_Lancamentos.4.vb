@@ -127,7 +127,9 @@ Partial Public Class frm_Importa_Dados_Ultimos_Lancamentos
                         Sql = String.Empty
 
                         With Rst1
-                            lbl_Vendedor_Indicador_Venda_Gerar.Text = !DS_ENTIDADE.Value
+                            If .RecordCount > 0 Then
+                                lbl_Vendedor_Indicador_Venda_Gerar.Text = !DS_ENTIDADE.Value
+                            End If
                             .Close()
                         End With
                         Rst1 = Nothing
@@ -190,7 +192,7 @@ Partial Public Class frm_Importa_Dados_Ultimos_Lancamentos
                         Sql = String.Empty
 
                         With Rst2
-                            If Not IsDBNull(Rst2("DS_ENTIDADE").Value) Then
+                            If .RecordCount > 0 AndAlso Not IsDBNull(Rst2("DS_ENTIDADE").Value) Then
                                 lbl_Transportador_Gerar.Text = Rst2("DS_ENTIDADE").Value
                             Else
                                 lbl_Transportador_Gerar.Text = ""
@@ -467,8 +469,8 @@ Partial Public Class frm_Importa_Dados_Ultimos_Lancamentos
 
         ' The current row is used rather than e.RowIndex, so this assumes the edited cell's row is
         ' still current when editing ends.
-        Dim n_Quant As String = dgv_Pesquisa.CurrentRow.Cells("NR_QUANTIDADE").Value
-        Dim n_Preco As String = dgv_Pesquisa.CurrentRow.Cells("VL_UNITARIO").Value
+        Dim n_Quant As String = Convert.ToString(dgv_Pesquisa.CurrentRow.Cells("NR_QUANTIDADE").Value)
+        Dim n_Preco As String = Convert.ToString(dgv_Pesquisa.CurrentRow.Cells("VL_UNITARIO").Value)
 
         If Not IsNumeric(n_Quant) Then
             n_Quant = 0
