@@ -43,6 +43,7 @@ Partial Public Class frm_Importa_Dados_Ultimos_Lancamentos
 
             Dim cmd As String
             If IsNumeric(txt_Produto.Text) Then
+                If Trim(txt_Produto.Text) Like "*[!0-9]*" Then Provider_Erro(frm_Principal.ErrorProvider, txt_Produto, "Nenhum Registro com este Código.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft) : e.Cancel = True : Exit Sub
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Material."
                 System.Windows.Forms.Application.DoEvents()
 
@@ -137,6 +138,7 @@ Partial Public Class frm_Importa_Dados_Ultimos_Lancamentos
             If (txt_Entidade.Text = txt_DescCampo) Then Exit Sub
 
             If IsNumeric(txt_Entidade.Text) Then
+                If Trim(txt_Entidade.Text) Like "*[!0-9]*" Then Provider_Erro(frm_Principal.ErrorProvider, txt_Entidade, "Nenhum Registro com este Código.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft) : e.Cancel = True : Exit Sub
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Entidade."
                 Application.DoEvents()
                 Dim rst As New ADODB.Recordset
