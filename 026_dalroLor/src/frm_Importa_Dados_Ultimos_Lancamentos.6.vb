@@ -57,7 +57,7 @@ Partial Public Class frm_Importa_Dados_Ultimos_Lancamentos
     End Sub
 
     Private Sub txt_Entidade_Gerar_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txt_Entidade_Gerar.Validating
-        Dim _Cmd As ADODB.Recordset
+        Dim _Cmd As ADODB.Recordset = Nothing
 
         Dim _Sql As String
 
@@ -68,10 +68,12 @@ Partial Public Class frm_Importa_Dados_Ultimos_Lancamentos
             If txt_Entidade_Gerar.Text = txt_DescCampo Then
                 Exit Sub
             End If
-            ' IsNumeric also accepts decimals and signs, and CLng rounds them. For example, "12.5"
-            ' is searched as 12 and "13.5" as 14. A value beyond the Long range throws, and the
-            ' Catch reports it. Cancel stays False in that case, so focus can leave the box.
+            ' IsNumeric also accepts decimals, separators and signs; such text is marked as not
+            ' found and keeps focus, so CLng only gets digits. A value beyond the Long range
+            ' throws, and the Catch reports it. Cancel stays False in that case, so focus can
+            ' leave the box.
             If IsNumeric(txt_Entidade_Gerar.Text) Then
+                If Trim(txt_Entidade_Gerar.Text) Like "*[!0-9]*" Then Provider_Erro(frm_Principal.ErrorProvider, txt_Entidade_Gerar, "Nenhum Registro com este Código.", ErrorIconAlignment.MiddleLeft) : e.Cancel = True : Exit Sub
                 frm_Principal.st_Status.Text = "Aguarde... Pesquisando Entidade."
                 ' DoEvents lets the status text repaint before the query blocks the UI thread. It
                 ' also processes any other pending messages at that moment.
@@ -136,6 +138,7 @@ Partial Public Class frm_Importa_Dados_Ultimos_Lancamentos
                 Provider_Erro(frm_Principal.ErrorProvider, txt_Entidade_Gerar, "", ErrorIconAlignment.MiddleLeft)
             End If
         Catch ex As Exception
+            Fechar_Recordset(_Cmd)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
