@@ -121,7 +121,7 @@ Partial Public Class frm_Importa_Dados_Ultimos_Lancamentos
                 End If
                 ' An end date earlier than the start date only shows an icon; e.Cancel is not set,
                 ' so focus still leaves.
-                If CDate(txt_DtFinal.Text) < CDate(txt_DtInicial.Text) Then
+                If IsDate(txt_DtInicial.Text) AndAlso CDate(txt_DtFinal.Text) < CDate(txt_DtInicial.Text) Then
                     Provider_Erro(frm_Principal.ErrorProvider, txt_DtFinal, "A Data de Emissão Final deve ser Maior que a Data de Emissão Inicial.", ErrorIconAlignment.MiddleLeft)
                 Else
                     Provider_Erro(frm_Principal.ErrorProvider, txt_DtInicial, "", ErrorIconAlignment.MiddleLeft)
