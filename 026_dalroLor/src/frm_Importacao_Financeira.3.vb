@@ -74,8 +74,8 @@ Partial Class frm_Importacao_Financeira
             End If
 
             ' Lancamento is one object reused for every row. Fields not assigned on a row keep the
-            ' value left by the previous row, and the three codes below are set only when their
-            ' text is numeric.
+            ' value left by the previous row; the three codes below are set from their text, or
+            ' cleared when it is not numeric.
             For Each item In listaLancamentos
 
                 ' Pega os campos gravados no grid e os atribui as variaveis 
@@ -109,18 +109,22 @@ Partial Class frm_Importacao_Financeira
                 Lancamento.Ds_Especie = item.Cells("DS_ESPECIE").Value
                 Lancamento.Cd_Identificador = item.Cells("CD_IDENTIFICADOR").Value
 
-                ' A non-numeric management account leaves Cd_ContaGerencial as it was on the
-                ' object.
                 If IsNumeric(txt_Conta_Gerencial.Text) Then
                     Lancamento.Cd_ContaGerencial = CInt(txt_Conta_Gerencial.Text)
+                Else
+                    Lancamento.Cd_ContaGerencial = Nothing
                 End If
 
                 If IsNumeric(txt_Centro_Custo.Text) Then
                     Lancamento.Cd_CentroCusto = CInt(txt_Centro_Custo.Text)
+                Else
+                    Lancamento.Cd_CentroCusto = Nothing
                 End If
 
                 If IsNumeric(txtTabelaContabil.Text) Then
                     Lancamento.CodigoTabelaContabil = CInt(txtTabelaContabil.Text)
+                Else
+                    Lancamento.CodigoTabelaContabil = Nothing
                 End If
 
                 ' Only cost splits with the same document, installment and identifier go with this
@@ -143,9 +147,8 @@ Partial Class frm_Importacao_Financeira
                     Dim resultadoProcedimento As Boolean = Lancamento.BaixarFinanceiro(Lancamento)
                     If resultadoProcedimento = False Then
                         ' When more than one row is selected, a failed posting only asks whether
-                        ' to continue. Answering No leaves at once, so the rejection summary, the
-                        ' grid refresh, Loading_Fim and the status reset below do not run, and
-                        ' rows posted so far stay posted.
+                        ' to continue. Answering No stops the loop, and rows posted so far stay
+                        ' posted.
                         If listaLancamentos.Count > 1 Then
                             If MsgBox("Houve um problema durante o procedimento de Baixa: " & _
                                vbCrLf & "Lanc.: " & Lancamento.Cd_Lancamento & " - Parc.: " & Lancamento.Nr_Parcela & "/" & item.Cells("NR_PARCELAS").Value & _
@@ -153,7 +156,7 @@ Partial Class frm_Importacao_Financeira
                                ", Vl Pag.: " & Format(Lancamento.Vl_Pagamento, "Standard") & _
                                ", Vl Saldo: " & Format(Lancamento.Vl_Saldo, "Standard") & "." & vbCrLf & _
                                "Deseja continuar com as importações dos resgistros restantes?", _
-                               MsgBoxStyle.Information + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.No Then Exit Sub
+                               MsgBoxStyle.Information + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.No Then Exit For
                         Else
                             ' Only single-row failures reach the rejected list. After the first
                             ' entry, each new entry is prefixed with "|".
@@ -181,8 +184,8 @@ Partial Class frm_Importacao_Financeira
             frm_Principal.st_Status.Text = "Pronto."
 
         Catch Ex As Exception
-            ' An exception stops the loop with earlier rows already posted. Loading_Fim is not
-            ' called on this path.
+            ' An exception stops the loop with earlier rows already posted. Trata_Erros ends the
+            ' loading state.
             Trata_Erros(Ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
         End Try
     End Sub
