@@ -9,8 +9,8 @@ Partial Public Class frm_Importacao_Financeira
         Dim CodigoFornecedorAdiantamento As String = "0"
         Dim ContaAdiantamento As String = ""
         Dim saldoLancamento As Decimal = linha.Cells("VL_SALDO").Value
-        Dim permitirEscolherAdiantamento = RepositorioBaseEmpresarial.ObterInstancia.BuscarPorQuery(Of Boolean)(String.Format("SELECT X_PERMITIR_SELECAO_CC_ADIANTAMENTO FROM TBL_FINANCEIRO_CONFIGURACOES WHERE CD_EMPRESA = {0} AND CD_FILIAL = {1}", txt_Empresa.Text, txt_Filial.Text))
-        Dim valorTotalAdiantamentoCliente = RepositorioBaseEmpresarial.ObterInstancia.BuscarPorQuery(Of Decimal)(String.Format("SELECT ISNULL(SUM(VL_SAIDA - VL_ENTRADA), 0) AS VL_ADIANTAMENTO FROM TBL_ENTIDADES_ADIANTAMENTOS WHERE CD_EMPRESA = {0} AND CD_FILIAL = {1} AND CD_ENTIDADE = {2}", txt_Empresa.Text, txt_Filial.Text, linha.Cells("CD_ENTIDADE").Value))
+        Dim permitirEscolherAdiantamento = RepositorioBaseEmpresarial.ObterInstancia.BuscarPorQuery(Of Boolean)(String.Format("SELECT X_PERMITIR_SELECAO_CC_ADIANTAMENTO FROM TBL_FINANCEIRO_CONFIGURACOES WHERE CD_EMPRESA = {0} AND CD_FILIAL = {1}", CLng(txt_Empresa.Text), CLng(txt_Filial.Text)))
+        Dim valorTotalAdiantamentoCliente = RepositorioBaseEmpresarial.ObterInstancia.BuscarPorQuery(Of Decimal)(String.Format("SELECT ISNULL(SUM(VL_SAIDA - VL_ENTRADA), 0) AS VL_ADIANTAMENTO FROM TBL_ENTIDADES_ADIANTAMENTOS WHERE CD_EMPRESA = {0} AND CD_FILIAL = {1} AND CD_ENTIDADE = {2}", CLng(txt_Empresa.Text), CLng(txt_Filial.Text), linha.Cells("CD_ENTIDADE").Value))
 
 
         If permitirEscolherAdiantamento = False Then
@@ -31,7 +31,7 @@ Partial Public Class frm_Importacao_Financeira
 
                 RepositorioBaseEmpresarial.ObterInstancia.Inserir("INSERT INTO DBO.TBL_ENTIDADES_ADIANTAMENTOS" & _
                                                "(    CD_ENTIDADE,                                                  CD_ITEM, NR_PARCELA,                                                         CD_CONTA_CORRENTE_ENTRADA,    CD_EMPRESA,             CD_FILIAL,             VL_ENTRADA,                                  DT_LANCAMENTO,                                                                                CD_LCTO_CP,                                                      DS_REFERENTE,                                                                               X_ADTO_FORNECEDOR)" & _
-                                               "VALUES                                     (" & linha.Cells("CD_ENTIDADE").Value & ", 1, " & linha.Cells("NR_PARCELA").Value & "," & ContaAdiantamento & ", " & Variaveis.Codigo_Empresa & ", " & Variaveis.Codigo_Filial & ", " & Replace(System.Convert.ToDouble(valorAdiantamento), ",", ".") & ",     CONVERT(DATETIME, '" & Format(Funcoes.Busca_DataHora_Servidor(1), "yyyy/MM/dd") & "', 102), " & linha.Cells("CD_LANCAMENTO").Value & ",  'BAIXA DO ADTO NA NF NR.:" & linha.Cells("NR_DOCUMENTO").Value & "', 1)")
+                                               "VALUES                                     (" & linha.Cells("CD_ENTIDADE").Value & ", 1, " & linha.Cells("NR_PARCELA").Value & "," & ContaAdiantamento & ", " & Variaveis.Codigo_Empresa & ", " & Variaveis.Codigo_Filial & ", " & Replace(System.Convert.ToDouble(valorAdiantamento), ",", ".") & ",     CONVERT(DATETIME, '" & Format(Funcoes.Busca_DataHora_Servidor(1), "yyyy/MM/dd") & "', 102), " & linha.Cells("CD_LANCAMENTO").Value & ",  'BAIXA DO ADTO NA NF NR.:" & Replace(System.Convert.ToString(linha.Cells("NR_DOCUMENTO").Value), "'", "''") & "', 1)")
 
                 valorAdiantamentoUtilizar -= valorAdiantamento
 
@@ -55,7 +55,7 @@ Partial Public Class frm_Importacao_Financeira
 
                 RepositorioBaseEmpresarial.ObterInstancia.Inserir("INSERT INTO DBO.TBL_ENTIDADES_ADIANTAMENTOS" & _
                                                "(    CD_ENTIDADE,                                                  CD_ITEM, NR_PARCELA,                                                         CD_CONTA_CORRENTE_ENTRADA,    CD_EMPRESA,             CD_FILIAL,             VL_ENTRADA,                                  DT_LANCAMENTO,                                                                                CD_LCTO_CP,                                                      DS_REFERENTE,                                                                               X_ADTO_FORNECEDOR)" & _
-                                               "VALUES                                     (" & linha.Cells("CD_ENTIDADE").Value & ", 1, " & linha.Cells("NR_PARCELA").Value & "," & ContaAdiantamento & ", " & Variaveis.Codigo_Empresa & ", " & Variaveis.Codigo_Filial & ", " & Replace(System.Convert.ToDouble(valorAdiantamento), ",", ".") & ",     CONVERT(DATETIME, '" & Format(Funcoes.Busca_DataHora_Servidor(1), "yyyy/MM/dd") & "', 102), " & linha.Cells("CD_LANCAMENTO").Value & ",  'BAIXA DO ADTO NA NF NR.:" & linha.Cells("NR_DOCUMENTO").Value & "', 1)")
+                                               "VALUES                                     (" & linha.Cells("CD_ENTIDADE").Value & ", 1, " & linha.Cells("NR_PARCELA").Value & "," & ContaAdiantamento & ", " & Variaveis.Codigo_Empresa & ", " & Variaveis.Codigo_Filial & ", " & Replace(System.Convert.ToDouble(valorAdiantamento), ",", ".") & ",     CONVERT(DATETIME, '" & Format(Funcoes.Busca_DataHora_Servidor(1), "yyyy/MM/dd") & "', 102), " & linha.Cells("CD_LANCAMENTO").Value & ",  'BAIXA DO ADTO NA NF NR.:" & Replace(System.Convert.ToString(linha.Cells("NR_DOCUMENTO").Value), "'", "''") & "', 1)")
 
                 valorAdiantamentoUtilizar -= valorAdiantamento
                 valorTotalAdiantamentoCliente -= valorAdiantamento
@@ -70,13 +70,13 @@ Partial Public Class frm_Importacao_Financeira
         Dim ContaSaidaAdiant As String = ""
         Dim ContaReferencial As String = ""
 
-        Dim valorTotalAdiantamentoCliente = RepositorioBaseEmpresarial.ObterInstancia.BuscarPorQuery(Of Decimal)(String.Format("SELECT ISNULL(SUM(VL_ENTRADA - VL_SAIDA), 0) AS VL_ADIANTAMENTO FROM TBL_ENTIDADES_ADIANTAMENTOS WHERE CD_EMPRESA = {0} AND CD_FILIAL = {1} AND CD_ENTIDADE = {2}", txt_Empresa.Text, txt_Filial.Text, linha.Cells("CD_ENTIDADE").Value))
+        Dim valorTotalAdiantamentoCliente = RepositorioBaseEmpresarial.ObterInstancia.BuscarPorQuery(Of Decimal)(String.Format("SELECT ISNULL(SUM(VL_ENTRADA - VL_SAIDA), 0) AS VL_ADIANTAMENTO FROM TBL_ENTIDADES_ADIANTAMENTOS WHERE CD_EMPRESA = {0} AND CD_FILIAL = {1} AND CD_ENTIDADE = {2}", CLng(txt_Empresa.Text), CLng(txt_Filial.Text), linha.Cells("CD_ENTIDADE").Value))
 
         If listaLancamentoSemAdiantamento.Contains(linha.Cells("NR_DOCUMENTO").Value) Then
             Return
         End If
 
-        ContaSaidaAdiant = RepositorioBaseEmpresarial.ObterInstancia.BuscarPorQuery(Of String)(String.Format("SELECT CD_CONTA_CORRENTE_SAIDA FROM TBL_ENTIDADES_ADIANTAMENTOS WHERE CD_EMPRESA = {0} AND CD_FILIAL = {1} AND CD_ENTIDADE = {2} AND X_ADTO_CLIENTE = 1", txt_Empresa.Text, txt_Filial.Text, linha.Cells("CD_ENTIDADE").Value))
+        ContaSaidaAdiant = RepositorioBaseEmpresarial.ObterInstancia.BuscarPorQuery(Of String)(String.Format("SELECT CD_CONTA_CORRENTE_SAIDA FROM TBL_ENTIDADES_ADIANTAMENTOS WHERE CD_EMPRESA = {0} AND CD_FILIAL = {1} AND CD_ENTIDADE = {2} AND X_ADTO_CLIENTE = 1", CLng(txt_Empresa.Text), CLng(txt_Filial.Text), linha.Cells("CD_ENTIDADE").Value))
 
         My.Forms.frm_Principal.st_Status.Text = "Aguarde ... Gerando Adiantamento ao Cliente informado."
 
@@ -85,7 +85,7 @@ Partial Public Class frm_Importacao_Financeira
         If ContaSaidaAdiant > 0 Then
 
             If txt_Conta_Contabil.Text = "" Then
-                ContaReferencial = RepositorioBaseEmpresarial.ObterInstancia.BuscarPorQuery(Of Integer)(String.Format("SELECT CD_CONTA_CTB_CLI FROM SEL_ENTIDADES_CONTA_CONTABEIS WHERE CD_EMPRESA = {0} AND CD_ENTIDADE = {1}", txt_Empresa.Text, linha.Cells("CD_ENTIDADE").Value))
+                ContaReferencial = RepositorioBaseEmpresarial.ObterInstancia.BuscarPorQuery(Of Integer)(String.Format("SELECT CD_CONTA_CTB_CLI FROM SEL_ENTIDADES_CONTA_CONTABEIS WHERE CD_EMPRESA = {0} AND CD_ENTIDADE = {1}", CLng(txt_Empresa.Text), linha.Cells("CD_ENTIDADE").Value))
             Else
                 ContaReferencial = txt_Conta_Contabil.Text
             End If
@@ -123,7 +123,7 @@ Partial Public Class frm_Importacao_Financeira
                                                                                           Replace(CDbl(ValorAdiantamento), ",", ".") & ", " & _
                                                                                           "CONVERT(DATETIME, '" & Format(Funcoes.Busca_DataHora_Servidor(1), "yyyy/MM/dd") & "', 102), " & _
                                                                                           linha.Cells("CD_LANCAMENTO").Value & ", " & _
-                                                                                          "'BAIXA DO ADTO NA NF NR.:" & linha.Cells("NR_DOCUMENTO").Value & "', " & _
+                                                                                          "'BAIXA DO ADTO NA NF NR.:" & Replace(System.Convert.ToString(linha.Cells("NR_DOCUMENTO").Value), "'", "''") & "', " & _
                                                                                           "1)" & _
                                                         vbCrLf & _
                                                         "                       ")
@@ -145,10 +145,10 @@ Partial Public Class frm_Importacao_Financeira
 
             ' Buscar valor total do adiantamento
             If cmb_Tipo_Arquivo_Importacao.SelectedItem = "Contas a Pagar" Then
-                valorTotalAdiantamentoEntidade = RepositorioBaseEmpresarial.ObterInstancia.BuscarPorQuery(Of Decimal)(String.Format("SELECT ISNULL(SUM(VL_SAIDA - VL_ENTRADA), 0) AS VL_ADIANTAMENTO FROM TBL_ENTIDADES_ADIANTAMENTOS WHERE CD_EMPRESA = {0} AND CD_FILIAL = {1} AND CD_ENTIDADE = {2} AND X_ADTO_FORNECEDOR = 1", txt_Empresa.Text, txt_Filial.Text, adiantamento.Cells("CD_ENTIDADE").Value))
+                valorTotalAdiantamentoEntidade = RepositorioBaseEmpresarial.ObterInstancia.BuscarPorQuery(Of Decimal)(String.Format("SELECT ISNULL(SUM(VL_SAIDA - VL_ENTRADA), 0) AS VL_ADIANTAMENTO FROM TBL_ENTIDADES_ADIANTAMENTOS WHERE CD_EMPRESA = {0} AND CD_FILIAL = {1} AND CD_ENTIDADE = {2} AND X_ADTO_FORNECEDOR = 1", CLng(txt_Empresa.Text), CLng(txt_Filial.Text), adiantamento.Cells("CD_ENTIDADE").Value))
             End If
             If cmb_Tipo_Arquivo_Importacao.SelectedItem = "Contas a Receber" Then
-                valorTotalAdiantamentoEntidade = RepositorioBaseEmpresarial.ObterInstancia.BuscarPorQuery(Of Decimal)(String.Format("SELECT ISNULL(SUM(VL_ENTRADA - VL_SAIDA), 0) AS VL_ADIANTAMENTO FROM TBL_ENTIDADES_ADIANTAMENTOS WHERE CD_EMPRESA = {0} AND CD_FILIAL = {1} AND CD_ENTIDADE = {2} AND X_ADTO_CLIENTE = 1", txt_Empresa.Text, txt_Filial.Text, adiantamento.Cells("CD_ENTIDADE").Value))
+                valorTotalAdiantamentoEntidade = RepositorioBaseEmpresarial.ObterInstancia.BuscarPorQuery(Of Decimal)(String.Format("SELECT ISNULL(SUM(VL_ENTRADA - VL_SAIDA), 0) AS VL_ADIANTAMENTO FROM TBL_ENTIDADES_ADIANTAMENTOS WHERE CD_EMPRESA = {0} AND CD_FILIAL = {1} AND CD_ENTIDADE = {2} AND X_ADTO_CLIENTE = 1", CLng(txt_Empresa.Text), CLng(txt_Filial.Text), adiantamento.Cells("CD_ENTIDADE").Value))
             End If
 
             ' Calcular valor do adiantamento
@@ -164,7 +164,7 @@ Partial Public Class frm_Importacao_Financeira
                         Integer.TryParse(System.Convert.ToString(linha.Cells("CD_FILIAL").Value), idFilial) AndAlso
                         Double.TryParse(System.Convert.ToString(linha.Cells("VL_SALDO").Value), vlSaldo) AndAlso
                         idEntidade = adiantamento.Cells("CD_ENTIDADE").Value AndAlso
-                        idFilial = linha.Cells("CD_FILIAL").Value Then
+                        idFilial = adiantamento.Cells("CD_FILIAL").Value Then
                     valorAdiantamentoCadastrado += vlSaldo
                 End If
 
