@@ -262,7 +262,7 @@ Partial Public Class frm_Financeiro_Manutencao
                 Else
                     If X_EmAberto.Checked = True Then
                         WHERE = WHERE & " AND (DT_BOMPARA < CONVERT(DATETIME, '" & Format(Busca_DataHora_Servidor(1), "yyyy-MM-dd") & "', 102)" & _
-                                                " OR DT_BOMPARA > CONVERT(DATETIME, '" & Format(Busca_DataHora_Servidor(1), "yyyy-MM-dd") & "', 102)) AND VL_CHEQUE > 0 AND (X_BAIXADO = 0)"
+                                                " OR DT_BOMPARA >= CONVERT(DATETIME, '" & Format(Busca_DataHora_Servidor(1), "yyyy-MM-dd") & "', 102)) AND VL_CHEQUE > 0 AND (X_BAIXADO = 0)"
                     Else
                         If X_Baixados.Checked = True Then
                             WHERE = WHERE & " AND (X_BAIXADO = 1)"
@@ -282,8 +282,8 @@ Partial Public Class frm_Financeiro_Manutencao
             ' Both branches filter VL_CHEQUE, so the written-off choice does not change the amount
             ' column.
             If X_Baixados.Checked = True Then
-                ' No IsNumeric test here. A blank final value makes CDbl throw and ends in the
-                ' Catch block.
+                ' No IsNumeric test here: Formata_Campos above has already turned a blank or
+                ' non-numeric value into 0,00.
                 If CDbl(txt_VlFinal.Text) > 0 Then
                     WHERE = WHERE & " AND (VL_CHEQUE BETWEEN " & Replace(CDbl(txt_VlInicial.Text), ",", ".") & " AND " & Replace(CDbl(txt_VlFinal.Text), ",", ".") & ")"
                 End If
