@@ -5,6 +5,7 @@ Partial Public Class frm_Financeiro_Titulos_APagar
 
 	Private Sub Documento_Gera_Parcelas()
 
+		Dim RsParcela As ADODB.Recordset = Nothing
 		Try
 
 			If IsNumeric(txt_Codigo.Text) = False Then Exit Sub
@@ -51,7 +52,7 @@ Partial Public Class frm_Financeiro_Titulos_APagar
 			frm_Principal.st_Status.Text = "Aguarde... Gerando Parcelas."
 			Application.DoEvents()
 
-			Dim RsParcela As New ADODB.Recordset
+			RsParcela = New ADODB.Recordset
 			With RsParcela
 				.ActiveConnection = CnBanco
 				.CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -147,7 +148,7 @@ Partial Public Class frm_Financeiro_Titulos_APagar
 							  		", CD_ID_CONTA_ANALISE_CREDITO_DDA" & _
 							  		", DS_CHAVE_PIX" & _
 							  	") VALUES " & _
-								"(" & txt_Codigo.Text & ", " & Codigo_Usuario & ", " & Codigo_Usuario & ", " & Conta_Carteira & ", " & RsParcela.Fields("Cd_Item").Value & ", '" & Dt_Bco & "', " & Replace(CStr(Vl_Parcela + Vl_Acrescimo + Vl_Adicional_Parcelas), ",", ".") & ", " & Replace(CStr((Vl_Parcela + Vl_Acrescimo + Vl_Adicional_Parcelas) / CDbl(txt_VlCotacao.Text)), ",", ".") & String.Format(",{0} , {1})", IIf(Carteira.UtilizaContaCorrenteEntidade, ContaCorrente, "NULL"), IIf(ChavePixFornecedor <> "", "'" & Replace(ChavePixFornecedor, "'", "''") & "'", "NULL")))
+								"(" & txt_Codigo.Text & ", " & Codigo_Usuario & ", " & Codigo_Usuario & ", " & Conta_Carteira & ", " & RsParcela.Fields("Cd_Item").Value & ", '" & Dt_Bco & "', " & Replace(CStr(Vl_Parcela + Vl_Acrescimo + Vl_Adicional_Parcelas), ",", ".") & ", " & Replace(CStr((Vl_Parcela + Vl_Acrescimo + Vl_Adicional_Parcelas) / CDbl(txt_VlCotacao.Text)), ",", ".") & String.Format(",{0} , {1})", IIf((Carteira.UtilizaContaCorrenteEntidade) And (Not ContaCorrente Is Nothing), ContaCorrente, "NULL"), IIf(ChavePixFornecedor <> "", "'" & Replace(ChavePixFornecedor, "'", "''") & "'", "NULL")))
 						Else
 							CnBanco.Execute(
 								"INSERT INTO TBL_FINANCEIRO_TITULOS_APAGAR_PARCELAS (" & _
@@ -185,6 +186,7 @@ Partial Public Class frm_Financeiro_Titulos_APagar
 
 
 		Catch ex As Exception
+			Fechar_Recordset(RsParcela)
 			Call Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)
 		End Try
 	End Sub
