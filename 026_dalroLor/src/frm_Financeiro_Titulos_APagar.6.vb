@@ -149,6 +149,7 @@ Partial Public Class frm_Financeiro_Titulos_APagar
                 End If
             End With
 
+            Fechar_Recordset(X_Rst)
             X_Rst = Nothing
 
             MsgBox("Cópia Efetuada com Sucesso!", MsgBoxStyle.Information, My.Application.Info.Title)
@@ -208,6 +209,7 @@ Partial Public Class frm_Financeiro_Titulos_APagar
                     ' DefaultButton2 makes No the default, so pressing Enter does not jump away
                     ' from the current entry.
                     If MsgBox("REGISTRO DUPLICADO!" & vbCr & "Deseja Visualizar o Lançamento?", MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2 + MsgBoxStyle.Question, My.Application.Info.Title) = MsgBoxResult.No Then
+                        .Close()
                         Exit Sub
                     Else
                         If txt_Codigo.Enabled Then txt_Codigo.Focus()
@@ -257,8 +259,10 @@ Partial Public Class frm_Financeiro_Titulos_APagar
                 X_Sql = String.Empty
 
                 If .Fields("TOTAL").Value > 0 Then
+                    .Close()
                     Return True
                 Else
+                    .Close()
                     Return False
                 End If
 
