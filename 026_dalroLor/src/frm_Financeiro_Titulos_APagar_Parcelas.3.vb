@@ -332,6 +332,8 @@ Partial Public Class frm_Financeiro_Titulos_APagar_Parcelas
             '
             If cmb_ChavePix.Text <> "Selecione uma Chave Pix." And cmb_ChavePix.Text <> "" Then
                 TbTitulos_APagarParcelas.Fields("DS_CHAVE_PIX").Value = cmb_ChavePix.Text
+            Else
+                TbTitulos_APagarParcelas.Fields("DS_CHAVE_PIX").Value = DBNull.Value
             End If
             '
             TbTitulos_APagarParcelas.Update()
