@@ -20,10 +20,10 @@ Partial Public Class frm_Forma_Pagamento
             Application.DoEvents()
             Formata_Campos()
 
-            ' The lookup always runs, but its result only blocks the save when this method is
-            ' marked as the default import type. A result of 0 means no other method holds that
+            ' The lookup runs only when this method is marked as the default import type, and its
+            ' result then blocks the save. A result of 0 means no other method holds that
             ' type.
-            Dim codigoFormaPagamento = ValidarTipoPadraoImportacao()
+            Dim codigoFormaPagamento = If(chkPadraoTipoPagamento.Checked, ValidarTipoPadraoImportacao(), 0)
             If codigoFormaPagamento > 0 AndAlso chkPadraoTipoPagamento.Checked Then
                 MsgBox($"Já existe a forma de pagamento código {codigoFormaPagamento} com o padrão de tipo de pagamento informado.", MsgBoxStyle.Information, "Atenção")
                 Exit Sub
