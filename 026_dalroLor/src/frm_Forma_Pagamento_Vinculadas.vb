@@ -1072,6 +1072,7 @@ Public Class frm_Forma_Pagamento_Vinculadas
             ' the grid position.
             Variaveis.Codigo_Pesquisado = dgv_Detalhamento.CurrentRow.Cells("CD_ID").Value
             Linha_Atual = dgv_Detalhamento.CurrentRow.Index
+            ReDim Vetor_Dados_Anterior(0)
 
             Localizar()
 
