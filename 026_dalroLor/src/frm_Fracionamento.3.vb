@@ -124,7 +124,7 @@ Partial Public Class frm_Fracionamento
             ' This discards a pending AddNew or edit so the failed save leaves no half-filled row
             ' behind.
             If TbFracionamento.State = 1 AndAlso Not TbFracionamento.BOF AndAlso Not TbFracionamento.EOF Then TbFracionamento.CancelUpdate()
-            TbFracionamento.Close()
+            Fechar_Recordset(TbFracionamento)
             Trata_Erros(ex.Message & vbNewLine & "Natureza do Evento: " & System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, Nothing)
         End Try
     End Sub
@@ -133,6 +133,8 @@ Partial Public Class frm_Fracionamento
         Try
 
             If Codigo_Pesquisado = Nothing Then Exit Sub
+
+            If lbl_Cod.Text <> CStr(Codigo_Pesquisado) Then ReDim Vetor_Dados_Anterior(0)
 
             Type_Cast(Me)
 
@@ -233,6 +235,7 @@ Partial Public Class frm_Fracionamento
                 If Not btn_Editar.Enabled Then
                     If MsgBox("Salvar Registro?", vbQuestion + vbYesNo, My.Application.Info.Title) = vbYes Then
                         Gravar(0)
+                        If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) Then Exit Sub
                     End If
                 End If
 
