@@ -129,8 +129,8 @@ Public Class frm_Fracionamento_Configuracoes
 
                             ' The history is written only when an earlier snapshot exists. The
                             ' first load after Novo has a single-element array, so it only seeds
-                            ' the snapshot. Each later load compares the screen against the
-                            ' previous load and records the differences for this record.
+                            ' the snapshot. Each later load of the same record compares the screen
+                            ' against the previous load and records the differences.
                             If Vetor_Dados_Anterior.Length > 1 Then
                                 Call Grava_Vetor_Dados_Tela(Me, "TBL_CONFIGURACOES_FRACIONAMENTO_PRODUCAO", lbl_Cod.Text, Vetor_Dados_Atual, Vetor_Dados_Anterior)
                             End If
@@ -379,6 +379,8 @@ Public Class frm_Fracionamento_Configuracoes
             ' selection.
             If Codigo_Pesquisado = 0 Then Exit Sub
 
+            If lbl_Cod.Text <> CStr(Codigo_Pesquisado) Then ReDim Vetor_Dados_Anterior(0)
+
             Call Type_Cast(Me)
 
             frm_Principal.st_Status.Text = "Aguarde... Buscando Registro."
@@ -467,6 +469,7 @@ Public Class frm_Fracionamento_Configuracoes
 
                     If Resp_Msg = 6 Then
                         Call Gravar(0)
+                        If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) = True Then Exit Sub
                     End If
                 End If
             End If
