@@ -30,6 +30,8 @@ Partial Public Class frm_Fracionamento_Entrada
 				Dim Rst As New ADODB.Recordset
 				Dim vSQL As String
 
+				Try
+
 				With Rst
 
 					.ActiveConnection = CnBanco
@@ -125,6 +127,10 @@ Partial Public Class frm_Fracionamento_Entrada
 
 				End With
 
+				Finally
+					Fechar_Recordset(Rst)
+				End Try
+
 				Rst = Nothing
 
 			Else
@@ -150,12 +156,16 @@ Partial Public Class frm_Fracionamento_Entrada
 							frm_Principal.st_Status.Text = "Aguarde... Buscando Custo Unitário."
 							Application.DoEvents()
 
-							Me.txt_VlCusto_Unitario.Text = Busca_Campo_Tabela(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, "VL_CUSTO_MEDIO", "SEL_MATERIAIS_PESQUISA",
+							If sugerirCustoSaida Then
+								BuscarTotalProducaoSaida()
+							Else
+								Me.txt_VlCusto_Unitario.Text = Busca_Campo_Tabela(System.Reflection.MethodInfo.GetCurrentMethod().Name, Me.Name, "VL_CUSTO_MEDIO", "SEL_MATERIAIS_PESQUISA",
 								"(CD_MATERIAL = " & txt_Produto.Text & " OR CD_CODBARRA = '" & txt_Produto.Text & "' OR CD_IDENTIFICACAO = '" & txt_Produto.Text & "'" & Get_Materiais_Codigo_Identificacao(txt_Produto.Text, False, False) & ") " &
 								"AND (CD_FILIAL = " & frm_Fracionamento.ed_Filial.Text & ") AND (X_ATIVO = 1) " &
 								"AND (CD_FILIAL_MATERIAL IS NULL OR CD_FILIAL_MATERIAL = '" & Codigo_Filial & "'" &
 								" OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & "'" &
 								" OR CD_FILIAL_MATERIAL LIKE '" & Codigo_Filial & ";%' OR CD_FILIAL_MATERIAL LIKE '%;" & Codigo_Filial & ";%')", "", "")
+							End If
 
 						End If
 
