@@ -177,13 +177,13 @@ Partial Public Class frm_Funcionario
 					.Fields("DS_COMPLEMENTO").Value = DBNull.Value
 				End If
 
-				If Not IsDBNull(txt_NrCrea.Text) Then
+				If Trim(txt_NrCrea.Text) <> "" Then
 					.Fields("NR_CREA").Value = txt_NrCrea.Text
 				Else
 					.Fields("NR_CREA").Value = DBNull.Value
 				End If
 
-				If Not IsDBNull(txt_NrCRC.Text) Then
+				If Trim(txt_NrCRC.Text) <> "" Then
 					.Fields("NR_CRC_CONTADOR").Value = txt_NrCRC.Text
 				Else
 					.Fields("NR_CRC_CONTADOR").Value = DBNull.Value
