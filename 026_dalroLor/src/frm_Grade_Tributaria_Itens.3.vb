@@ -124,6 +124,8 @@ Partial Public Class frm_Grade_Tributaria_Itens
             ' Zero means nothing to look up.
             If Codigo_Pesquisado = 0 Then Exit Sub
 
+            If lbl_ID.Text <> CStr(Codigo_Pesquisado) Then ReDim Vetor_Dados_Anterior(0)
+
             Type_Cast(Me)
 
             frm_Principal.st_Status.Text = "Aguarde... Buscando Registro."
@@ -225,6 +227,7 @@ Partial Public Class frm_Grade_Tributaria_Itens
                 If btn_Editar.Enabled = False Then
                     If MsgBox("Salvar Registro?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then
                         Gravar(0)
+                        If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) Then Exit Sub
                     End If
                 End If
             End If
