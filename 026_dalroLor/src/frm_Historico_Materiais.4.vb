@@ -243,7 +243,7 @@ Partial Public Class frm_Historico_Materiais
             End If
 
             If IsDate(txt_DtFinal.Text) Then
-                ls_Complemento = ls_Complemento & " AND " & "(CONVERT(VARCHAR, DT_ATUALIZACAO, 112) BETWEEN CONVERT(VARCHAR, '" & Data_Inicial_Filtro() & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
+                ls_Complemento = ls_Complemento & " AND " & "(CONVERT(VARCHAR, DT_ATUALIZACAO, 23) BETWEEN CONVERT(VARCHAR, '" & Data_Inicial_Filtro() & "', 102) AND CONVERT(VARCHAR, '" & Format(CDate(txt_DtFinal.Text), "yyyy-MM-dd") & "', 102))"
             End If
 
             '-------------------------
