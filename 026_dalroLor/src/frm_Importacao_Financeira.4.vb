@@ -171,11 +171,11 @@ Partial Public Class frm_Importacao_Financeira
             Centra_Pesquisa(frm_PesqFilial, Me.Name, False, False)
 
             ' The filter is built from the texts of txt_Empresa and txt_Filial as they stand after
-            ' the lookup window returns. Both must hold numeric codes for the condition to be well
-            ' formed. If this throws, Controla_ContaGerencial is skipped and the error goes to
-            ' Trata_Erros.
-            Nr_Regime_Apuracao_Custo = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, "", "NR_REGIME_APURACAO_CUSTOS", "TBL_EMPRESAS_FILIAIS", " CD_EMPRESA = " & txt_Empresa.Text & " AND CD_FILIAL =" & txt_Filial.Text, "", "")
-            Controla_ContaGerencial()
+            ' the lookup window returns, and only when both hold numeric codes.
+            If IsNumeric(txt_Empresa.Text) AndAlso IsNumeric(txt_Filial.Text) Then
+                Nr_Regime_Apuracao_Custo = Busca_Campo_Tabela(System.Reflection.MethodBase.GetCurrentMethod().Name, "", "NR_REGIME_APURACAO_CUSTOS", "TBL_EMPRESAS_FILIAIS", " CD_EMPRESA = " & txt_Empresa.Text & " AND CD_FILIAL =" & txt_Filial.Text, "", "")
+                Controla_ContaGerencial()
+            End If
 
         Catch ex As Exception
             Trata_Erros(ex.Message & vbCrLf & "Natureza do Evento: " & Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, Nothing)
