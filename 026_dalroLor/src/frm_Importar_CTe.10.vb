@@ -114,24 +114,27 @@ Partial Public Class frm_Importar_CTe
             Rst.CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
             If Variaveis.X_Exibir_Adiantamentos_Todas_Filiais = False Then
-                SQL = "SELECT ISNULL(SUM(VL_SAIDA),0) AS VL_SAIDA, CD_CONTA_CORRENTE_ENTRADA FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS WHERE (CD_EMPRESA = " & Codigo_Empresa & ") AND (CD_FILIAL = " & Codigo_Filial & ") GROUP BY CD_CONTA_CORRENTE_ENTRADA, CD_ENTIDADE, X_ADTO_FORNECEDOR HAVING CD_ENTIDADE = " & Fornecedor & " AND X_ADTO_FORNECEDOR = 1 "
+                SQL = "SELECT ISNULL(SUM(VL_SAIDA),0) AS VL_SAIDA, CD_CONTA_CORRENTE_ENTRADA FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS WHERE (CD_EMPRESA = " & Codigo_Empresa & ") AND (CD_FILIAL = " & Codigo_Filial & ") GROUP BY CD_CONTA_CORRENTE_ENTRADA, CD_ENTIDADE, X_ADTO_FORNECEDOR HAVING CD_ENTIDADE = " & Fornecedor & " AND X_ADTO_FORNECEDOR = 1 ORDER BY ISNULL(SUM(VL_SAIDA),0) - ISNULL(SUM(VL_ENTRADA),0) DESC"
             Else
-                SQL = "SELECT ISNULL(SUM(VL_SAIDA),0) AS VL_SAIDA, CD_CONTA_CORRENTE_ENTRADA FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS WHERE (CD_EMPRESA = " & Codigo_Empresa & ") GROUP BY CD_CONTA_CORRENTE_ENTRADA, CD_ENTIDADE, X_ADTO_FORNECEDOR HAVING CD_ENTIDADE = " & Fornecedor & " AND X_ADTO_FORNECEDOR = 1 "
+                SQL = "SELECT ISNULL(SUM(VL_SAIDA),0) AS VL_SAIDA, CD_CONTA_CORRENTE_ENTRADA FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS WHERE (CD_EMPRESA = " & Codigo_Empresa & ") GROUP BY CD_CONTA_CORRENTE_ENTRADA, CD_ENTIDADE, X_ADTO_FORNECEDOR HAVING CD_ENTIDADE = " & Fornecedor & " AND X_ADTO_FORNECEDOR = 1 ORDER BY ISNULL(SUM(VL_SAIDA),0) - ISNULL(SUM(VL_ENTRADA),0) DESC"
             End If
 
             Call Procedures.Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, Rst, SQL)
             SQL = String.Empty
 
+            ' One row per account, the account with the largest open balance first: the balance and
+            ' the write-off below are of that account.
             If Rst.RecordCount > 0 Then
                 Total_Adiantamento = Rst.Fields("VL_SAIDA").Value
+                Conta_Corrente_Entrada = Rst.Fields("CD_CONTA_CORRENTE_ENTRADA").Value.ToString()
             End If
 
             If Rst.State = 1 Then Rst.Close()
 
             If Variaveis.X_Exibir_Adiantamentos_Todas_Filiais = False Then
-                SQL = "SELECT ISNULL(SUM(VL_ENTRADA),0) AS VL_ENTRADA, CD_CONTA_CORRENTE_ENTRADA FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS WHERE (CD_EMPRESA = " & Codigo_Empresa & ") AND (CD_FILIAL = " & Codigo_Filial & ") GROUP BY CD_CONTA_CORRENTE_ENTRADA, CD_ENTIDADE, X_ADTO_FORNECEDOR HAVING CD_ENTIDADE = " & Fornecedor & " AND X_ADTO_FORNECEDOR = 1"
+                SQL = "SELECT ISNULL(SUM(VL_ENTRADA),0) AS VL_ENTRADA, CD_CONTA_CORRENTE_ENTRADA FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS WHERE (CD_EMPRESA = " & Codigo_Empresa & ") AND (CD_FILIAL = " & Codigo_Filial & ") GROUP BY CD_CONTA_CORRENTE_ENTRADA, CD_ENTIDADE, X_ADTO_FORNECEDOR HAVING CD_ENTIDADE = " & Fornecedor & " AND X_ADTO_FORNECEDOR = 1 AND CD_CONTA_CORRENTE_ENTRADA = " & Val(Conta_Corrente_Entrada)
             Else
-                SQL = "SELECT ISNULL(SUM(VL_ENTRADA),0) AS VL_ENTRADA, CD_CONTA_CORRENTE_ENTRADA FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS WHERE (CD_EMPRESA = " & Codigo_Empresa & ") GROUP BY CD_CONTA_CORRENTE_ENTRADA, CD_ENTIDADE, X_ADTO_FORNECEDOR HAVING CD_ENTIDADE = " & Fornecedor & " AND X_ADTO_FORNECEDOR = 1"
+                SQL = "SELECT ISNULL(SUM(VL_ENTRADA),0) AS VL_ENTRADA, CD_CONTA_CORRENTE_ENTRADA FROM dbo.TBL_ENTIDADES_ADIANTAMENTOS WHERE (CD_EMPRESA = " & Codigo_Empresa & ") GROUP BY CD_CONTA_CORRENTE_ENTRADA, CD_ENTIDADE, X_ADTO_FORNECEDOR HAVING CD_ENTIDADE = " & Fornecedor & " AND X_ADTO_FORNECEDOR = 1 AND CD_CONTA_CORRENTE_ENTRADA = " & Val(Conta_Corrente_Entrada)
             End If
 
             Call Procedures.Abrir_RecordSet(System.Reflection.MethodInfo.GetCurrentMethod.Name, Me.Name, 0, Rst, SQL)
