@@ -154,7 +154,7 @@ Partial Public Class frm_Importar_CTe
                             ' 1. It is negative when rounding pushed the unit value up, as with
                             ' 100.00 over 6 rows: 16.67 * 6 = 100.02, leftover -2.
                             mValor_Ajuste = Format(Valor_Total_Documento - (mValor_Unitario * .RecordCount), "0.00")
-                            mValor_Ajuste = Int(mValor_Ajuste * 100)
+                            mValor_Ajuste = Math.Round(mValor_Ajuste * 100)
                         End If
 
                         ' A unit value of zero, such as 0.01 over 3 rows, writes nothing and only
