@@ -96,7 +96,7 @@ Partial Public Class frm_Financeiro_Titulos_APagar
                             End If
                             ' Titles flagged X_FORNECEDOR_DESPESA hide panels 16 and 17 while
                             ' editing. New records always show them.
-                            If TbTitulos_APagar.Fields("X_FORNECEDOR_DESPESA").Value = True Then
+                            If Not IsDBNull(TbTitulos_APagar.Fields("X_FORNECEDOR_DESPESA").Value) AndAlso TbTitulos_APagar.Fields("X_FORNECEDOR_DESPESA").Value = True Then
                                 With Me
                                     .Panel17.Visible = False
                                     .Panel16.Visible = False

@@ -91,6 +91,7 @@ Partial Public Class frm_Fracionamento_Entrada
                     stSQL = "SELECT DS_ALMOXARIFADO FROM DBO.TBL_MATERIAIS_ALMOXARIFADO WHERE CD_ALMOXARIFADO = " & txt_Almoxarifado.Text & " AND (CD_EMPRESA = " & Codigo_Empresa & ") AND (CD_FILIAL = " & Codigo_Filial & ")"
                     Abrir_RecordSet(System.Reflection.MethodBase.GetCurrentMethod.Name, Me.Name, 0, rst, stSQL)
                     stSQL = String.Empty
+                    Try
 
                     If .RecordCount = 0 Then
                         Provider_Erro(frm_Principal.ErrorProvider, txt_Almoxarifado, "Nenhum Registro Encontrado com este Código.", System.Windows.Forms.ErrorIconAlignment.MiddleLeft)
@@ -103,7 +104,9 @@ Partial Public Class frm_Fracionamento_Entrada
                     End If
 
                     ' The recordset is closed before the reference is dropped.
-                    .Close()
+                    Finally
+                        Fechar_Recordset(rst)
+                    End Try
                 End With
                 rst = Nothing
             Else

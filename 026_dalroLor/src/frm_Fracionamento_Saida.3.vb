@@ -155,6 +155,8 @@ Partial Public Class frm_Fracionamento_Saida
         Try
             If Codigo_Pesquisado = 0 Then Exit Sub
 
+            If ed_Item.Text <> CStr(Codigo_Pesquisado) Then ReDim Vetor_Dados_Anterior(0)
+
             Type_Cast(Me)
             frm_Principal.st_Status.Text = "Aguarde... Buscando Registro."
             Application.DoEvents()
@@ -246,6 +248,7 @@ Partial Public Class frm_Fracionamento_Saida
                 If Not btn_Editar.Enabled Then
                     If MsgBox("Salvar Registro?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, My.Application.Info.Title) = MsgBoxResult.Yes Then
                         Gravar(0)
+                        If Verifica_ErrorProvider(Me, frm_Principal.ErrorProvider) Then Exit Sub
                     End If
                 End If
 

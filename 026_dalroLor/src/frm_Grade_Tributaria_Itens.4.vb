@@ -386,9 +386,9 @@ Partial Public Class frm_Grade_Tributaria_Itens
             ' check nor the formatting runs.
             If txt_VlPauta.Text = txt_DescCampo Then Exit Sub
 
-            ' A positive value clears this field's error mark. Text that cannot be converted
-            ' throws here, and Formata_Campos is then skipped.
-            If CDbl(txt_VlPauta.Text) > 0 Then
+            ' A positive value clears this field's error mark. Non-empty text that cannot be
+            ' converted throws here, and Formata_Campos is then skipped.
+            If txt_VlPauta.Text <> vbNullString AndAlso CDbl(txt_VlPauta.Text) > 0 Then
                 Provider_Erro(frm_Principal.ErrorProvider, txt_VlPauta, "", ErrorIconAlignment.MiddleLeft)
             End If
 
