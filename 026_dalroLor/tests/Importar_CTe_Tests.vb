@@ -133,4 +133,85 @@ Public Class Importar_CTe_Tests
         Assert.Equal({"1:1333.34", "2:1333.33", "3:1333.33"}, Titulo.ToArray())
     End Sub
 
+    ''' <summary>
+    ''' An entry of 199,93 on a payment form of twenty terms: each term is 10,00 and the seven cents too many are
+    ''' taken off the first seven, so the instalments sum to the total.
+    ''' </summary>
+    <Fact>
+    Public Sub Parcelas_da_entrada_com_sobra_de_sete_centavos_somam_o_total()
+        Dim Soma As String = ""
+        Dim Gerou As Object = Nothing
+        Dim Mensagens = Tela_Teste.Executar(
+            Sub()
+                Thread.CurrentThread.CurrentCulture = New CultureInfo("pt-BR")
+                Tela_Teste.Principal_Sem_Login()
+                System.Configuration.ConfigurationManager.RefreshSection("connectionStrings")
+                Runtime.CompilerServices.RuntimeHelpers.RunClassConstructor(GetType(Funcoes).TypeHandle)
+                Tela_Teste.Em_Esquema(Esquema,
+                    "CREATE TABLE TBL_COMPRAS_NOTAFISCAL_ENTRADA (CD_ENTRADA INT, NR_DOCUMENTO VARCHAR(20), CD_MOEDA INT, VL_COTACAO NUMERIC(15,4)); " &
+                    "INSERT INTO TBL_COMPRAS_NOTAFISCAL_ENTRADA VALUES (77, '123', NULL, 0); " &
+                    "CREATE TABLE TBL_FINANCEIRO_FORMAS_PAGAMENTO (CD_FORMA_PAGAMENTO INT, NR_METODO_TITULOS_VENCIDO_FIM_SEMANA INT, X_ENTRADA_PERCENTUAL BOOLEAN, X_DESCONTA_RETENCAO_PARCELAS BOOLEAN); " &
+                    "INSERT INTO TBL_FINANCEIRO_FORMAS_PAGAMENTO VALUES (5, 0, FALSE, FALSE); " &
+                    "CREATE TABLE TBL_FINANCEIRO_FORMAS_PAGAMENTO_DIAS (CD_FORMA_PAGAMENTO INT, CD_ITEM INT, NR_DIAS INT); " &
+                    "INSERT INTO TBL_FINANCEIRO_FORMAS_PAGAMENTO_DIAS SELECT 5, G, G * 30 FROM GENERATE_SERIES(1, 20) G; " &
+                    "CREATE TABLE TBL_COMPRAS_NOTAFISCAL_ENTRADA_PARCELAS (CD_ENTRADA INT, CD_USUARIO INT, CD_USUARIOAT INT, NR_PARCELA INT, DT_ATUALIZACAO TIMESTAMP, " &
+                    "DT_VENCIMENTO TIMESTAMP, VL_PARCELA NUMERIC(15,2), VL_PARCELA_MOEDA NUMERIC(15,2), DS_CODIGO_BARRA VARCHAR(60), DS_LINHA_DIGITAVEL VARCHAR(60))",
+                    Function(Sql) Traducao(Replace(Sql, "',102)", "', 102)")),
+                    Sub()
+                        Variaveis.Codigo_Empresa = 1
+                        Variaveis.Codigo_Filial = 1
+                        Variaveis.Codigo_Usuario = 1
+                        ' The server's date is read on the program's connection entry, whose search path is public.
+                        ConexaoBd.CnBanco.Execute("CREATE OR REPLACE FUNCTION public.GETDATE () RETURNS TIMESTAMP LANGUAGE SQL AS 'SELECT LOCALTIMESTAMP'")
+                        Try
+                            Using Tela As New frm_Importar_CTe
+                                Tela.CreateControl()
+                                Achar(Of TextBox)(Tela, "txt_FrPagto").Text = "5"
+                                Gerou = Chamar(Tela, "Documento_Gera_Parcelas", "77", "199,93", "5", "10/03/2026")
+                            End Using
+                        Finally
+                            ConexaoBd.CnBanco.Execute("DROP FUNCTION IF EXISTS public.GETDATE ()")
+                        End Try
+                        Soma = Tela_Teste.Linhas("SELECT COUNT(*) || ':' || COALESCE(SUM(VL_PARCELA), 0) || ':' || COUNT(CASE WHEN VL_PARCELA = 9.99 THEN 1 END) FROM TBL_COMPRAS_NOTAFISCAL_ENTRADA_PARCELAS")(0)
+                    End Sub)
+            End Sub)
+        Assert.Empty(Mensagens)
+        Assert.Equal(True, Gerou)
+        Assert.Equal("20:199.93:7", Soma)
+    End Sub
+
+    ''' <summary>
+    ''' Supplier 40 has advances on two accounts: account 1, paid out 100,00 and all used, and account 2, paid out
+    ''' 300,00 and not used. The open balance offered is that of account 2, 300,00, not the sums of whichever account
+    ''' each of the two queries gave first.
+    ''' </summary>
+    <Fact>
+    Public Sub Saldo_de_adiantamento_do_fornecedor_e_o_da_conta_com_saldo_em_aberto()
+        Dim Mensagens = Tela_Teste.Executar(
+            Sub()
+                Thread.CurrentThread.CurrentCulture = New CultureInfo("pt-BR")
+                Tela_Teste.Principal_Sem_Login()
+                Tela_Teste.Em_Esquema(Esquema,
+                    "CREATE TABLE TBL_ENTIDADES_ADIANTAMENTOS (CD_EMPRESA INT, CD_FILIAL INT, CD_ENTIDADE INT, CD_CONTA_CORRENTE_ENTRADA INT, VL_SAIDA NUMERIC(15,2), VL_ENTRADA NUMERIC(15,2), X_ADTO_FORNECEDOR INT); " &
+                    "INSERT INTO TBL_ENTIDADES_ADIANTAMENTOS VALUES (1, 1, 40, 1, 100, NULL, 1), (1, 1, 40, 1, NULL, 100, 1), (1, 1, 40, 2, 300, NULL, 1); " &
+                    "CREATE TABLE TBL_FINANCEIRO_TITULOS_APAGAR (CD_LANCAMENTO INT, CD_ENTRADA_COMPRA INT); INSERT INTO TBL_FINANCEIRO_TITULOS_APAGAR VALUES (9, 77)",
+                    Function(Sql) Regex.Replace(Traducao(Sql), "\bISNULL\(", "COALESCE(", RegexOptions.IgnoreCase),
+                    Sub()
+                        Variaveis.Codigo_Empresa = 1
+                        Variaveis.Codigo_Filial = 1
+                        Variaveis.X_Exibir_Adiantamentos_Todas_Filiais = False
+                        Variaveis.X_Permitir_Baixar_Adto = True
+                        Try
+                            Using Tela As New frm_Importar_CTe
+                                Tela.CreateControl()
+                                Chamar(Tela, "Documento_Baixa_Adiantamento", "40", "77", "10/03/2026", "123")
+                            End Using
+                        Finally
+                            Variaveis.X_Permitir_Baixar_Adto = False
+                        End Try
+                    End Sub)
+            End Sub)
+        Assert.Equal({"Atenção! O Fornecedor Atual Possui Adiantamento em Aberto." & vbCrLf & "Saldo de Adiantamentos em Aberto: 300,00" & vbCrLf & "Deseja usar o Saldo de Adiantamento?"}, Mensagens.ToArray())
+    End Sub
+
 End Class
