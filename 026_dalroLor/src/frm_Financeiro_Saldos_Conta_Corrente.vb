@@ -199,10 +199,8 @@ Public Class frm_Financeiro_Saldos_Conta_Corrente
                     If Not Array.TrueForAll(Split(txt_Conta_Corrente.Text, ";"), Function(vpConta) IsNumeric(vpConta)) Then
                         txt_Conta_Corrente.Text = ""
                         lbl_Conta_Corrente.Text = ""
-                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Corrente, "", ErrorIconAlignment.MiddleLeft)
-                    Else
-                        Call Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Corrente, "", ErrorIconAlignment.MiddleLeft)
                     End If
+                    Call Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Corrente, "", ErrorIconAlignment.MiddleLeft)
                 Else
                     lbl_Conta_Corrente.Text = ""
                     Call Provider_Erro(frm_Principal.ErrorProvider, txt_Conta_Corrente, "", ErrorIconAlignment.MiddleLeft)

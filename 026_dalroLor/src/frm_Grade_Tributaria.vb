@@ -319,10 +319,7 @@ Public Class frm_Grade_Tributaria
 
         Catch ex As System.Exception
 
-            Try
-                Call Transacao_Cancelar(Me)
-            Catch
-            End Try
+            Call Transacao_Cancelar(Me)
 
             Call Trata_Erros(ex.Message & vbNewLine &
                              "Natureza do Evento: " & System.Reflection.MethodBase.GetCurrentMethod().Name, Me.Name, Nothing)

@@ -9,8 +9,7 @@ Imports dalroLor
 Public Class Financeiro_Projecoes_Tests
 
     Private Shared Function Traducao(Sql As String) As String
-        Sql = Regex.Replace(Replace(Sql, " WITH (NOLOCK)", ""), "\bDBO\.", "", RegexOptions.IgnoreCase)
-        Return Regex.Replace(Sql, "CONVERT\(DATETIME, ('[^']*'), 102\)", "CAST($1 AS TIMESTAMP)", RegexOptions.IgnoreCase)
+        Return Regex.Replace(Tela_Teste.Sem_Dialeto(Sql), "CONVERT\(DATETIME, ('[^']*'), 102\)", "CAST($1 AS TIMESTAMP)", RegexOptions.IgnoreCase)
     End Function
 
     ''' <summary>
