@@ -71,7 +71,7 @@ namespace Mivorio.Empresarial.Servico
 
                     foreach(var log in logs)
                     {
-                        ((DBO.RepositorioBase)rep).Inserir(log);
+                        rep.Inserir(log);
                     }
 
                     return true;

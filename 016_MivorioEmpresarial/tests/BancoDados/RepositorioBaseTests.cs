@@ -92,9 +92,9 @@ namespace MivorioEmpresarial.Tests.BancoDados
             Assert.Equal(primeiro + 1, segundo);
             Assert.Equal("bia", repositorio.BuscarPorQuery<string>($"SELECT DS_LOGIN FROM TBL_USUARIOS WHERE CD_CODUSUARIO = {segundo}"));
 
-            ((Mivorio.Empresarial.DBO.RepositorioBase)repositorio).Inserir(new UsuarioAcessoFiliai { CodigoUsuario = segundo, CodigoFilial = 1, DescricaoFilial = "Y" });
+            repositorio.Inserir(new UsuarioAcessoFiliai { CodigoUsuario = segundo, CodigoFilial = 1, DescricaoFilial = "Y" });
             Assert.Equal(segundo, repositorio.BuscarPorQuery<int>("SELECT CD_USUARIO FROM TBL_USUARIOS_ACESSOS_FILIAIS WHERE CD_FILIAL = 1"));
-            ((Mivorio.Empresarial.DBO.RepositorioBase)repositorio).Inserir(new AcessoEmpresa { cdUsuario = segundo, cdEmpresa = 4 });
+            repositorio.Inserir(new AcessoEmpresa { cdUsuario = segundo, cdEmpresa = 4 });
             Assert.Equal(4, repositorio.BuscarPorQueryGerador<AcessoEmpresa>($"CD_USUARIO = {segundo}").cdEmpresa);
         }
 

@@ -62,7 +62,7 @@ namespace Mivorio.Empresarial.Negocios.Faturamento.DCe
                     new XElement(Ns + "ide", new XElement(Ns + "cDCe", codigoLancamento), new XElement(Ns + "dhEmi", DateTime.Now.ToString("yyyy-MM-ddTHH:mm:sszzz"))),
                     new XElement(Ns + "emit", new XElement(Ns + "cEmpresa", _codigoEmpresa), new XElement(Ns + "cFilial", _codigoFilial)),
                     itens.Select((item, i) => new XElement(Ns + "det", new XAttribute("nItem", i + 1),
-                        new XElement(Ns + "prod", new XElement(Ns + "xProd", (string)((System.Collections.Generic.IDictionary<string, object>)item).Where(p => p.Key == "DS_MATERIAL").Select(p => Convert.ToString(p.Value)).FirstOrDefault()),
+                        new XElement(Ns + "prod", new XElement(Ns + "xProd", ((System.Collections.Generic.IDictionary<string, object>)item).Where(p => p.Key == "DS_MATERIAL").Select(p => Convert.ToString(p.Value)).FirstOrDefault()),
                             new XElement(Ns + "qCom", Convert.ToString(((System.Collections.Generic.IDictionary<string, object>)item).Where(p => p.Key == "NR_QUANTIDADE").Select(p => p.Value).FirstOrDefault(), System.Globalization.CultureInfo.InvariantCulture)),
                             new XElement(Ns + "vProd", Convert.ToString(((System.Collections.Generic.IDictionary<string, object>)item).Where(p => p.Key == "VL_TOTAL").Select(p => p.Value).FirstOrDefault(), System.Globalization.CultureInfo.InvariantCulture))))),
                     new XElement(Ns + "total", new XElement(Ns + "vDC", Convert.ToString(dce == null ? 0 : ((System.Collections.Generic.IDictionary<string, object>)dce).Where(p => p.Key == "VL_TOTAL").Select(p => p.Value).FirstOrDefault(), System.Globalization.CultureInfo.InvariantCulture))));
