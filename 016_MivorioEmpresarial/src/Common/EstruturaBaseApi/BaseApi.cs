@@ -75,23 +75,17 @@ namespace Mivorio.Empresarial.Common.EstruturaBaseApi
         {
             DefinirProtocolosTlsSsl();
 
-            var requisicao = configuararRequisicao.Invoke();
-
-            return requisicao;
+            return configuararRequisicao.Invoke();
         }
 
         protected IRestResponse ExecutarRequisicaoSemTratamento(RestRequest requisicao)
         {
-            var retorno = _api.Execute(requisicao);
-
-            return retorno;
+            return _api.Execute(requisicao);
         }
 
         protected string ExecutarRequisicaoInvoke(Func<string> requisicao)
         {
-            var retorno = requisicao.Invoke();
-
-            return retorno;
+            return requisicao.Invoke();
         }
     }
 }

@@ -17,33 +17,28 @@ namespace Mivorio.Empresarial.EstruturaBaseApi.EstruturaApi
             IDictionary<string, string> headers, object dados = null)
         {
             var request = ConfigurarRequisicao(metodo, urlMetodo, headers, dados);
-            var response = ExecutarRequisicao(request);
 
-            return response;
+            return ExecutarRequisicao(request);
         }
 
         public IRestResponse RetornoRequisicaoSemTratamento(Method metodo, string urlMetodo,
             IDictionary<string, string> headers, object dados = null)
         {
             var requisicao = ConfigurarRequisicao(metodo, urlMetodo, headers, dados);
-            var response = ExecutarRequisicaoSemTratamento(requisicao);
 
-            return response;
+            return ExecutarRequisicaoSemTratamento(requisicao);
         }
 
         public string RetornoRequisicaoConfigurandoRequisicao(Func<RestRequest> configuararRequisicao)
         {
             var requisicao = ConfigurarRequisicaoInvoke(configuararRequisicao);
-            var resultado = ExecutarRequisicao(requisicao);
 
-            return resultado;
+            return ExecutarRequisicao(requisicao);
         }
 
         public string RetornoRequisicaoConfigurandoExecucao(Func<string> requisicao)
         {
-            var resultado = ExecutarRequisicaoInvoke(requisicao);
-
-            return resultado;
+            return ExecutarRequisicaoInvoke(requisicao);
         }
     }
 }
