@@ -37,7 +37,7 @@ namespace Mivorio.Empresarial.Servico.ImportacaoNfseNotaEntrada
                         DataEntrada = nota.DataEmissao,
                         DadosCadastrarFornecedor = new DadosCadastrarParte
                         {
-                            Cnpj = nota.CnpjPrestador, InscricaoMunicipal = nota.InscricaoMunicipal, Endereco = nota.Endereco, EnderecoNumero = nota.Numero2,
+                            Cnpj = nota.CnpjPrestador, InscricaoMunicipal = nota.InscricaoMunicipal, Endereco = nota.Endereco, EnderecoNumero = nota.EnderecoNumero,
                             Complemento = nota.Complemento, Bairro = nota.Bairro, Cep = nota.Cep, Email = nota.Email
                         },
                         Itens = nota.Servicos.Select((s, i) => new NfseImportacaoItem

@@ -35,7 +35,7 @@ namespace Mivorio.Empresarial.Servico.ImportacaoNfseNotaFaturamento.ImportacaoNF
                         CnpjTomador = nota.CnpjTomador,
                         DadosCadastrarCliente = new DadosCadastrarParte
                         {
-                            CpfCnpj = nota.CnpjTomador, InscricaoMunicipal = nota.InscricaoMunicipal, Endereco = nota.Endereco, EnderecoNumero = nota.Numero2,
+                            CpfCnpj = nota.CnpjTomador, InscricaoMunicipal = nota.InscricaoMunicipal, Endereco = nota.Endereco, EnderecoNumero = nota.EnderecoNumero,
                             Complemento = nota.Complemento, Bairro = nota.Bairro, Cep = nota.Cep, Email = nota.Email
                         },
                         Itens = nota.Servicos.Select((s, i) => new NfseImportacaoItem

@@ -22,7 +22,7 @@ namespace Mivorio.Empresarial.Servico.ImportacaoNfse
         public decimal Valor { get; set; }
         public string InscricaoMunicipal { get; set; }
         public string Endereco { get; set; }
-        public string Numero2 { get; set; }
+        public string EnderecoNumero { get; set; }
         public string Complemento { get; set; }
         public string Bairro { get; set; }
         public string Cep { get; set; }
@@ -75,7 +75,7 @@ namespace Mivorio.Empresarial.Servico.ImportacaoNfse
                         Valor = Numero(Valor(inf, "ValorServicos", "vServ")),
                         InscricaoMunicipal = Valor(parte, "InscricaoMunicipal"),
                         Endereco = Valor(parte, "Endereco", "xLgr"),
-                        Numero2 = Valor(parte, "Numero", "nro"),
+                        EnderecoNumero = Valor(parte, "Numero", "nro"),
                         Complemento = Valor(parte, "Complemento", "xCpl"),
                         Bairro = Valor(parte, "Bairro", "xBairro"),
                         Cep = Digitos(Valor(parte, "Cep", "CEP")),
