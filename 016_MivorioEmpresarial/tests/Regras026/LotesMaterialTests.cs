@@ -2,7 +2,7 @@ using System.Linq;
 using Mivorio.Empresarial.Repositorio.Materiais;
 using MivorioEmpresarial.Tests.BancoDados;
 using MivorioEmpresarial.Tests.Servicos;
-using MivorioEmpresarial.Tests.Servicos2;
+using MivorioEmpresarial.Tests.ServicosLotesPedidos;
 using Xunit;
 
 namespace MivorioEmpresarial.Tests.Regras026
@@ -12,7 +12,7 @@ namespace MivorioEmpresarial.Tests.Regras026
     {
         public LotesMaterialTests(BancoDadosFixture banco)
         {
-            BancoServicos2.Preparar(banco);
+            BancoServicosLotesPedidos.Preparar(banco);
             BancoRegras026.Preparar(banco);
             // Branch 1 of company 82: lot 8201 holds 5 of material 8201, lot 8202 holds 9, lot 8203 is used up, lot 8204 holds another material;
             // lot 8205 holds 20 in another branch.

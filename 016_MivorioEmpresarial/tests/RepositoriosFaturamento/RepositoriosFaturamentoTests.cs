@@ -15,7 +15,7 @@ using MivorioEmpresarial.Tests.BancoDados;
 using MivorioEmpresarial.Tests.Servicos;
 using Xunit;
 
-namespace MivorioEmpresarial.Tests.Repositorios45
+namespace MivorioEmpresarial.Tests.RepositoriosFaturamento
 {
     /// <summary>
     /// The invoicing, quotation, pickup-location and default-settings repositories 026's screens build, against

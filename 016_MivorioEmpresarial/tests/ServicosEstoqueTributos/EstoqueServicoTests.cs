@@ -6,7 +6,7 @@ using MivorioEmpresarial.Tests.BancoDados;
 using MivorioEmpresarial.Tests.Servicos;
 using Xunit;
 
-namespace MivorioEmpresarial.Tests.Servicos3
+namespace MivorioEmpresarial.Tests.ServicosEstoqueTributos
 {
     /// <summary>The stock views the stock service reads, as plain tables of this suite (emptied for each test).</summary>
     [Collection(BancoDadosColecao.Nome)]

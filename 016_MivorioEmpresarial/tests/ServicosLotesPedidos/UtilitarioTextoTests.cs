@@ -1,7 +1,7 @@
 using Mivorio.Empresarial.Utilitarios;
 using Xunit;
 
-namespace MivorioEmpresarial.Tests.Servicos2
+namespace MivorioEmpresarial.Tests.ServicosLotesPedidos
 {
     public class UtilitarioTextoTests
     {

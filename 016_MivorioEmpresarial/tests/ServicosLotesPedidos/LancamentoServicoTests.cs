@@ -6,7 +6,7 @@ using MivorioEmpresarial.Tests.BancoDados;
 using MivorioEmpresarial.Tests.Servicos;
 using Xunit;
 
-namespace MivorioEmpresarial.Tests.Servicos2
+namespace MivorioEmpresarial.Tests.ServicosLotesPedidos
 {
     /// <summary>The payable bill the copy screen passes as the document type (TBL_FINANCEIRO_TITULOS_APAGAR).</summary>
     public class TituloPagar
@@ -18,7 +18,7 @@ namespace MivorioEmpresarial.Tests.Servicos2
     {
         public LancamentoServicoTests(BancoDadosFixture banco)
         {
-            BancoServicos2.Preparar(banco);
+            BancoServicosLotesPedidos.Preparar(banco);
             var hoje = DateTime.Today;
             BancoServicos.Executar($@"
 INSERT INTO TBL_FINANCEIRO_TITULOS_APAGAR (CD_LANCAMENTO, CD_EMPRESA, CD_FILIAL) VALUES (7301, 73, 1), (7302, 73, 2);

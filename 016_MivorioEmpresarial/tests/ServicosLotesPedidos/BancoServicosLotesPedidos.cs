@@ -1,14 +1,14 @@
 using MivorioEmpresarial.Tests.BancoDados;
 using MivorioEmpresarial.Tests.Servicos;
 
-namespace MivorioEmpresarial.Tests.Servicos2
+namespace MivorioEmpresarial.Tests.ServicosLotesPedidos
 {
     /// <summary>
     /// The tables the lot, accounting-period and order services read, with the columns they use (plain SQL,
     /// created when missing, completed when another test made them); this suite's rows (codes 7300-7399,
     /// company 73) are cleared for each test.
     /// </summary>
-    public static class BancoServicos2
+    public static class BancoServicosLotesPedidos
     {
         private const string Esquema = @"
 ALTER TABLE TBL_EMPRESAS ADD COLUMN IF NOT EXISTS X_USA_CONTROLE_LOTES BOOLEAN NOT NULL DEFAULT FALSE;

@@ -7,7 +7,7 @@ using MivorioEmpresarial.Tests.BancoDados;
 using MivorioEmpresarial.Tests.Servicos;
 using Xunit;
 
-namespace MivorioEmpresarial.Tests.Repositorios5
+namespace MivorioEmpresarial.Tests.RepositoriosEstoqueFinanceiro
 {
     /// <summary>The serial-number stock search, the advance settlements and the prescription counter (codes 8500-8599, company 85).</summary>
     [Collection(BancoDadosColecao.Nome)]

@@ -6,14 +6,14 @@ using MivorioEmpresarial.Tests.BancoDados;
 using MivorioEmpresarial.Tests.Servicos;
 using Xunit;
 
-namespace MivorioEmpresarial.Tests.Servicos2
+namespace MivorioEmpresarial.Tests.ServicosLotesPedidos
 {
     [Collection(BancoDadosColecao.Nome)]
     public class PedidoServicoTests
     {
         public PedidoServicoTests(BancoDadosFixture banco)
         {
-            BancoServicos2.Preparar(banco);
+            BancoServicosLotesPedidos.Preparar(banco);
             // Subgroup 7301: 10% from 10 to 19 units, 15% from 20 up; material 7303 is of another subgroup.
             BancoServicos.Executar(@"
 INSERT INTO TBL_CONFIGURACOES_PADRAO_SISTEMA (CD_CONFIGURACAO, X_UTILIZAR_DESCONTO_QUANTIDADE) VALUES (73, TRUE);

@@ -5,7 +5,7 @@ using MivorioEmpresarial.Tests.BancoDados;
 using MivorioEmpresarial.Tests.Servicos;
 using Xunit;
 
-namespace MivorioEmpresarial.Tests.Servicos3
+namespace MivorioEmpresarial.Tests.ServicosEstoqueTributos
 {
     [Collection(BancoDadosColecao.Nome)]
     public class GradeTributariaServicoTests

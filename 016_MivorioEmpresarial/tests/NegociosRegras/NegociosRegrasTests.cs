@@ -8,7 +8,7 @@ using MivorioEmpresarial.Tests.BancoDados;
 using MivorioEmpresarial.Tests.Servicos;
 using Xunit;
 
-namespace MivorioEmpresarial.Tests.Negocios6
+namespace MivorioEmpresarial.Tests.NegociosRegras
 {
     /// <summary>Rules of the business services 026 calls: public-sector terms, equal apportionment shares, the NF-e query answer.</summary>
     [Collection(BancoDadosColecao.Nome)]

@@ -6,14 +6,14 @@ using MivorioEmpresarial.Tests.BancoDados;
 using MivorioEmpresarial.Tests.Servicos;
 using Xunit;
 
-namespace MivorioEmpresarial.Tests.Servicos2
+namespace MivorioEmpresarial.Tests.ServicosLotesPedidos
 {
     [Collection(BancoDadosColecao.Nome)]
     public class BuscasTests
     {
         public BuscasTests(BancoDadosFixture banco)
         {
-            BancoServicos2.Preparar(banco);
+            BancoServicosLotesPedidos.Preparar(banco);
             BancoServicos.Executar(@"
 INSERT INTO TBL_ENTIDADES (CD_ENTIDADE, DS_NOME, NR_CPFCNPJSEM_FORMATACAO) VALUES (7301, 'Matriz', '11222333000181'), (7302, 'Filial Sul', '11222333000262'),
     (7303, 'JOSÉ DA SILVA', NULL);

@@ -9,7 +9,7 @@ using MivorioEmpresarial.Tests.BancoDados;
 using MivorioEmpresarial.Tests.Servicos;
 using Xunit;
 
-namespace MivorioEmpresarial.Tests.Servicos2
+namespace MivorioEmpresarial.Tests.ServicosLotesPedidos
 {
     [Collection(BancoDadosColecao.Nome)]
     public class LoteServicoTests : IDisposable
@@ -20,7 +20,7 @@ namespace MivorioEmpresarial.Tests.Servicos2
 
         public LoteServicoTests(BancoDadosFixture banco)
         {
-            BancoServicos2.Preparar(banco);
+            BancoServicosLotesPedidos.Preparar(banco);
             var hoje = DateTime.Today;
             // Lots of material 7301: 7301 expires in 10 days (entered 5 days ago), 7302 in 40 days (entered 30
             // days ago), 7303 expired yesterday, 7304 has no stock.

@@ -15,7 +15,7 @@ using MivorioEmpresarial.Tests.BancoDados;
 using MivorioEmpresarial.Tests.Servicos;
 using Xunit;
 
-namespace MivorioEmpresarial.Tests.Servicos47
+namespace MivorioEmpresarial.Tests.ServicosNfse
 {
     /// <summary>
     /// The NFS-e repository, the sales-invoice, other-notes and price-list services and the purchase-invoice repository 026's invoice screens build, against the test database;

@@ -5,14 +5,14 @@ using MivorioEmpresarial.Tests.BancoDados;
 using MivorioEmpresarial.Tests.Servicos;
 using Xunit;
 
-namespace MivorioEmpresarial.Tests.Servicos2
+namespace MivorioEmpresarial.Tests.ServicosLotesPedidos
 {
     [Collection(BancoDadosColecao.Nome)]
     public class CompraServicoTests
     {
         public CompraServicoTests(BancoDadosFixture banco)
         {
-            BancoServicos2.Preparar(banco);
+            BancoServicosLotesPedidos.Preparar(banco);
             BancoServicos.Executar("CREATE TABLE IF NOT EXISTS TBL_COMPRAS_NOTAFISCAL_ENTRADA (CD_LANCAMENTO INTEGER NOT NULL PRIMARY KEY); " +
                                    "CREATE TABLE IF NOT EXISTS TBL_COMPRAS_NOTAFISCAL_ENTRADA_ITENS (CD_ITEM INTEGER NOT NULL PRIMARY KEY);");
             BancoServicos.CompletarColunas<NotaCompra>();
