@@ -103,7 +103,7 @@ Partial Public Module Procedures
             ' changes which message the user sees. This branch needs "DELETE" at character 5, the
             ' next one at character 1. A message containing "SelectedIndex" matches an empty
             ' branch and shows nothing at all.
-            If CStr(Mid(Erro, 5, 6)) = "DELETE" Then
+            If Mid(Erro, 5, 6) = "DELETE" Then
 
                 Dim Arr_Cnpj_Formatado() As String = Split(Erro, "dbo.")
                 Dim Arr_Tabela_Erro() As String = Split(Erro, ", column")
@@ -121,7 +121,7 @@ Partial Public Module Procedures
                 & vbNewLine & "BARRA STATUS: " & Variaveis.st_Status.Text
                 frm_Erros.ShowDialog()
 
-            ElseIf CStr(Mid(Erro, 1, 6)) = "DELETE" Then
+            ElseIf Mid(Erro, 1, 6) = "DELETE" Then
 
                 Dim Arr_Cnpj_Formatado() As String = Split(Erro, "dbo.")
                 Dim Arr_Tabela_Erro() As String = Split(Erro, ", column")
@@ -133,7 +133,7 @@ Partial Public Module Procedures
                 & vbNewLine & "BARRA STATUS: " & Variaveis.st_Status.Text
                 frm_Erros.ShowDialog()
 
-            ElseIf CStr(Mid(Erro, 1, 12)) = "SQLSERVER - " Then
+            ElseIf Mid(Erro, 1, 12) = "SQLSERVER - " Then
 
                 Variaveis.frm_Nome = Ds_Formulario
                 ' Starting at character 13 drops the 12-character "SQLSERVER - " prefix. Mid
@@ -213,7 +213,7 @@ Partial Public Module Procedures
 
                 Cursor.Current = System.Windows.Forms.Cursors.Default
 
-            ElseIf CStr(Mid(Erro, 1, 10)) = "DllInscE32" Then
+            ElseIf Mid(Erro, 1, 10) = "DllInscE32" Then
 
                 MsgBox("A Inscrição Estadual não pode ser Validada!" & vbNewLine _
                 & "Motivo: " & Erro _
@@ -222,7 +222,7 @@ Partial Public Module Procedures
 
                 Cursor.Current = System.Windows.Forms.Cursors.Default
 
-            ElseIf CStr(Mid(Erro, 1, 48)) = "A linha não pode ser localizada para atualização" Then
+            ElseIf Mid(Erro, 1, 48) = "A linha não pode ser localizada para atualização" Then
 
                 MsgBox("Os Dados do Lançamento Atual Foram Alterados!" & vbNewLine _
                 & "Não é Possível Atualizar o Lançamento com os Dados Atuais." & vbNewLine & "Motivo: " & Erro _
@@ -231,7 +231,7 @@ Partial Public Module Procedures
 
                 Cursor.Current = System.Windows.Forms.Cursors.Default
 
-            ElseIf CStr(Mid(Erro, 1, 26)) = "ConnectionOpen (Connect())" Then
+            ElseIf Mid(Erro, 1, 26) = "ConnectionOpen (Connect())" Then
 
                 MsgBox("O Servidor do Banco de Dados não foi Localizado!" & vbNewLine & "Motivo: " & Erro _
                 & vbNewLine & "Solução: Verifique as Configurações da Conexão com o Servidor." _
@@ -239,7 +239,7 @@ Partial Public Module Procedures
 
                 Cursor.Current = System.Windows.Forms.Cursors.Default
 
-            ElseIf CStr(Mid(Erro, 1, 21)) = "Login failed for user" Or CStr(Mid(Erro, 1, 25)) = "Falha de logon do usuário" Then
+            ElseIf Mid(Erro, 1, 21) = "Login failed for user" Or Mid(Erro, 1, 25) = "Falha de logon do usuário" Then
 
                 MsgBox("Falha no Login do Usuário do Banco de Dados!" & vbNewLine & "Motivo: " & Erro _
                 & vbNewLine & "Solução: Verifique a Senha do Usuário do Banco de Dados." _
