@@ -105,7 +105,7 @@ Partial Public Module Procedures
             ' branch and shows nothing at all.
             If Mid(Erro, 5, 6) = "DELETE" Then
 
-                Dim Arr_Cnpj_Formatado() As String = Split(Erro, "dbo.")
+                Dim Arr_Erro_Dbo() As String = Split(Erro, "dbo.")
                 Dim Arr_Tabela_Erro() As String = Split(Erro, ", column")
                 ' The table name is cut from the position of the character just before "dbo." up
                 ' to the text before ", column", then "dbo." is removed. Example: "xx dbo.Tab,
@@ -113,7 +113,7 @@ Partial Public Module Procedures
                 ' 3, 8) gives " dbo.Tab" and the result is " Tab", keeping the leading character.
                 ' If the message has ", column" but no "dbo.", the length goes negative, Mid
                 ' throws, and the outer Catch shows "ERRO DESCONHECIDO" instead.
-                Dim Ds_Tabela_Erro As String = Replace(Mid(Erro, Len(Arr_Cnpj_Formatado(0)), Len(Arr_Tabela_Erro(0)) + 1 - Len(Arr_Cnpj_Formatado(0))), "dbo.", "")
+                Dim Ds_Tabela_Erro As String = Replace(Mid(Erro, Len(Arr_Erro_Dbo(0)), Len(Arr_Tabela_Erro(0)) + 1 - Len(Arr_Erro_Dbo(0))), "dbo.", "")
 
                 Variaveis.frm_Nome = Ds_Formulario
                 frm_Erros.txt_Erro.Text = "Existem Informações Relacionadas com os Dados Atuais. " _
@@ -123,9 +123,9 @@ Partial Public Module Procedures
 
             ElseIf Mid(Erro, 1, 6) = "DELETE" Then
 
-                Dim Arr_Cnpj_Formatado() As String = Split(Erro, "dbo.")
+                Dim Arr_Erro_Dbo() As String = Split(Erro, "dbo.")
                 Dim Arr_Tabela_Erro() As String = Split(Erro, ", column")
-                Dim Ds_Tabela_Erro As String = Replace(Mid(Erro, Len(Arr_Cnpj_Formatado(0)), Len(Arr_Tabela_Erro(0)) + 1 - Len(Arr_Cnpj_Formatado(0))), "dbo.", "")
+                Dim Ds_Tabela_Erro As String = Replace(Mid(Erro, Len(Arr_Erro_Dbo(0)), Len(Arr_Tabela_Erro(0)) + 1 - Len(Arr_Erro_Dbo(0))), "dbo.", "")
 
                 Variaveis.frm_Nome = Ds_Formulario
                 frm_Erros.txt_Erro.Text = "Existem Informações Relacionadas com os Dados Atuais. " _
