@@ -390,10 +390,9 @@ Public Module Funcoes
     End Function
 
     Public Function Tira_CaracteresEspeciais(ByVal des As String) As String
-        Dim nomeArquivo As String = des
         Dim SB As New System.Text.StringBuilder()
 
-        For Each c As Char In nomeArquivo
+        For Each c As Char In des
             If (Char.IsLetterOrDigit(c) OrElse c = " "c) Then
                 SB.Append(c)
             End If
