@@ -389,10 +389,10 @@ Public Module Funcoes
         End Try
     End Function
 
-    Public Function Tira_CaracteresEspeciais(ByVal des As String) As String
+    Public Function Tira_CaracteresEspeciais(ByVal Texto As String) As String
         Dim SB As New System.Text.StringBuilder()
 
-        For Each c As Char In des
+        For Each c As Char In Texto
             If (Char.IsLetterOrDigit(c) OrElse c = " "c) Then
                 SB.Append(c)
             End If
