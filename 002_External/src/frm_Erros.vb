@@ -63,7 +63,7 @@ Partial Public Class frm_Erros
 
             For IntContador = 0 To Vetor_Tabela.Length - 1
                 ' Verifica se o Recordset está aberto. Caso esteja, fecha ele.
-                If Rst.State = 1 Then Rst.Close()
+                If Rst.State = ADODB.ObjectStateEnum.adStateOpen Then Rst.Close()
 
                 ' SQL Server allows at most one identity column per table, so the first row is
                 ' enough. The value is reset for each table so that an earlier table's identity
@@ -81,7 +81,7 @@ Partial Public Class frm_Erros
                 Application.DoEvents()
 
                 ' Verifica se o Recordset está aberto. Caso esteja, fecha ele.
-                If Rst.State = 1 Then Rst.Close()
+                If Rst.State = ADODB.ObjectStateEnum.adStateOpen Then Rst.Close()
 
                 Sql_Recordset = "SELECT COLUMN_NAME, DATA_TYPE, CASE WHEN IS_NULLABLE = 'NO' THEN 'NOT NULL' ELSE 'NULL' END AS IS_NULLABLE, CHARACTER_MAXIMUM_LENGTH, NUMERIC_PRECISION, NUMERIC_SCALE, COLUMN_DEFAULT FROM INFORMATION_SCHEMA.COLUMNS WHERE INFORMATION_SCHEMA.COLUMNS.TABLE_NAME='" & Vetor_Tabela(IntContador) & "'"
                 Rst.Open(Sql_Recordset, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockReadOnly)
@@ -209,7 +209,7 @@ Partial Public Class frm_Erros
                 Application.DoEvents()
 
                 ' Verifica se o Recordset está aberto. Caso esteja, fecha ele.
-                If Rst.State = 1 Then Rst.Close()
+                If Rst.State = ADODB.ObjectStateEnum.adStateOpen Then Rst.Close()
 
                 Sql_Recordset = "SELECT DISTINCT INFORMATION_SCHEMA.TABLE_CONSTRAINTS.TABLE_NAME, INFORMATION_SCHEMA.TABLE_CONSTRAINTS.CONSTRAINT_NAME, INFORMATION_SCHEMA.TABLE_CONSTRAINTS.CONSTRAINT_TYPE, INFORMATION_SCHEMA.KEY_COLUMN_USAGE.COLUMN_NAME, INFORMATION_SCHEMA.KEY_COLUMN_USAGE.ORDINAL_POSITION FROM INFORMATION_SCHEMA.TABLE_CONSTRAINTS INNER JOIN INFORMATION_SCHEMA.KEY_COLUMN_USAGE ON INFORMATION_SCHEMA.TABLE_CONSTRAINTS.CONSTRAINT_NAME = INFORMATION_SCHEMA.KEY_COLUMN_USAGE.CONSTRAINT_NAME WHERE INFORMATION_SCHEMA.TABLE_CONSTRAINTS.TABLE_NAME = '" & Vetor_Tabela(IntContador) & "' AND INFORMATION_SCHEMA.TABLE_CONSTRAINTS.CONSTRAINT_TYPE = 'PRIMARY KEY' ORDER BY INFORMATION_SCHEMA.KEY_COLUMN_USAGE.ORDINAL_POSITION"
                 Rst.Open(Sql_Recordset, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockReadOnly)
@@ -268,7 +268,7 @@ Partial Public Class frm_Erros
                 Application.DoEvents()
 
                 ' Verifica se o Recordset está aberto. Caso esteja, fecha ele.
-                If Rst.State = 1 Then Rst.Close()
+                If Rst.State = ADODB.ObjectStateEnum.adStateOpen Then Rst.Close()
 
                 ' Each row pairs one child column with the parent column at the same
                 ' ORDINAL_POSITION within the referenced key.
@@ -337,7 +337,7 @@ Partial Public Class frm_Erros
                     Application.DoEvents()
 
                     ' Verifica se o Recordset está aberto. Caso esteja, fecha ele.
-                    If Rst.State = 1 Then Rst.Close()
+                    If Rst.State = ADODB.ObjectStateEnum.adStateOpen Then Rst.Close()
 
                     Sql_Recordset = "SELECT OBJ.NAME AS NOME_TRIGGER, TRG.DEFINITION, TBL.NAME FROM SYS.SQL_MODULES TRG, SYS.TRIGGERS OBJ, SYS.TABLES TBL WHERE TRG.OBJECT_ID = OBJ.OBJECT_ID AND OBJ.PARENT_ID = TBL.OBJECT_ID AND TBL.NAME = '" & Vetor_Tabela(IntContador) & "'"
                     Rst.Open(Sql_Recordset, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockReadOnly)
@@ -380,7 +380,7 @@ Partial Public Class frm_Erros
                     Application.DoEvents()
 
                     ' Verifica se o Recordset está aberto. Caso esteja, fecha ele.
-                    If Rst.State = 1 Then Rst.Close()
+                    If Rst.State = ADODB.ObjectStateEnum.adStateOpen Then Rst.Close()
 
                     ' The IS NOT NULL filter keeps only columns that have a description, so
                     ' columns without one are never touched.
@@ -424,7 +424,7 @@ Partial Public Class frm_Erros
                     Application.DoEvents()
 
                     ' Verifica se o Recordset está aberto. Caso esteja, fecha ele.
-                    If Rst.State = 1 Then Rst.Close()
+                    If Rst.State = ADODB.ObjectStateEnum.adStateOpen Then Rst.Close()
 
                     Sql_Recordset = "SELECT OBJ.NAME, TRG.DEFINITION FROM SYS.SQL_MODULES TRG, SYS.VIEWS OBJ WHERE TRG.OBJECT_ID = OBJ.OBJECT_ID AND OBJ.NAME = '" & Vetor_View(IntContador) & "'"
                     Rst.Open(Sql_Recordset, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockReadOnly)
@@ -465,7 +465,7 @@ Partial Public Class frm_Erros
             Next
 
             ' The recordset may still be open from the last view query.
-            If Rst.State = 1 Then Rst.Close()
+            If Rst.State = ADODB.ObjectStateEnum.adStateOpen Then Rst.Close()
 
             Rst = Nothing
 
