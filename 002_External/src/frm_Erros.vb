@@ -10,7 +10,6 @@ Partial Public Class frm_Erros
             Dim Sql_Primary_Key As String
             Dim Sql_Create_Tabela As String
             Dim Sql_Indices_Tabela As String
-            Dim Sql_Nome_Table As String
             Dim Sql_Data_Type As String
             Dim Sql_NomeCampoAutoInc As String
             Dim Sql_View As String
@@ -34,7 +33,6 @@ Partial Public Class frm_Erros
             Sql_NomeCampoAutoInc = ""
             Sql_Create_Tabela = ""
             Sql_Indices_Tabela = ""
-            Sql_Nome_Table = ""
             Sql_Data_Type = ""
             Sql_Primary_Key = ""
             Sql_Campos_Tabela_Foreign_Key = ""
@@ -117,8 +115,6 @@ Partial Public Class frm_Erros
 
                         If Conta_Registros > 0 Then
                             ' Verifica se a coluna nao existe no banco de dados local
-                            Sql_Nome_Table = Rst.Fields("COLUMN_NAME").Value
-
                             st_Status.Text = "Aguarde... Verificando Estrutura da Coluna de Dados."
                             Application.DoEvents()
 
