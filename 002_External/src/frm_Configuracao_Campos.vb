@@ -98,10 +98,10 @@ Public Class frm_Configuracao_Campos
     Private Sub frm_Usuarios_Configuracao_Pesquisas_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
         Try
             Select Case Asc(e.KeyChar)
-                ' 27 is Escape and 13 is Enter; Enter moves focus through Enter_Tab.
-                Case 27
+                ' Enter moves focus through Enter_Tab.
+                Case Keys.Escape
                     Me.Close()
-                Case 13
+                Case Keys.Enter
                     Enter_Tab(Me, e)
             End Select
         Catch ex As Exception

@@ -125,9 +125,9 @@ Public Class frm_Usuarios_Configuracao_Grid
     Private Sub frm_Usuarios_Configuracao_Grid_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
         Try
             Select Case Asc(e.KeyChar)
-                Case 27 'Esc
+                Case Keys.Escape
                     Me.Close()
-                Case 13 'Enter
+                Case Keys.Enter
                     Call Enter_Tab(Me, e)
             End Select
         Catch ex As Exception
