@@ -17,11 +17,11 @@ Class Zip
         Dim entryFullPath As String
         Dim destinationRoot As String
         Dim NumberExtracted As Integer = 0
-        Dim s As ZipInputStream = Nothing
+        Dim zipStream As ZipInputStream = Nothing
 
         Try
 
-            s = New ZipInputStream(File.OpenRead(source))
+            zipStream = New ZipInputStream(File.OpenRead(source))
 
             ' Create destination folder if it doesn't exist
             If Not Directory.Exists(destination) Then
@@ -33,7 +33,7 @@ Class Zip
             destinationRoot = Path.GetFullPath(destination & Path.DirectorySeparatorChar)
 
             ' Extract each entry of the zip
-            While (InlineAssignHelper(entry, s.GetNextEntry()) IsNot Nothing)
+            While (InlineAssignHelper(entry, zipStream.GetNextEntry()) IsNot Nothing)
 
                 ' Skip entries that would resolve outside the destination folder
                 entryFullPath = Path.GetFullPath(destination & Path.DirectorySeparatorChar & entry.Name)
@@ -63,7 +63,7 @@ Class Zip
                 If Not entryFileName = String.Empty Then
                     ' This must run before the next GetNextEntry call, because the stream only
                     ' yields the current entry's data.
-                    DecompressAndWriteFile(destination & Path.DirectorySeparatorChar & entry.Name, s)
+                    DecompressAndWriteFile(destination & Path.DirectorySeparatorChar & entry.Name, zipStream)
                     NumberExtracted += 1
                 End If
 
@@ -75,8 +75,8 @@ Class Zip
         Catch ex As Exception
             Throw
         Finally
-            If s IsNot Nothing Then
-                s.Close()
+            If zipStream IsNot Nothing Then
+                zipStream.Close()
             End If
         End Try
 
