@@ -29,21 +29,21 @@ Public Class Atualiza_Procedures
             ' the first script is looked up as "X.1.2.31.1.sql".
             Dim strTitulo As String = thisExe.GetName().Name.ToString
             Dim sr As StreamReader
-            Dim image As System.IO.Stream
+            Dim scriptStream As System.IO.Stream
             Dim consulta As String = ""
 
             ' GetManifestResourceStream matches the full name exactly and is case-sensitive. A
             ' misspelled or renamed resource returns Nothing, and that step is silently skipped
             ' rather than reported.
-            image = thisExe.GetManifestResourceStream(strTitulo & ".1.2.31.1.sql")
+            scriptStream = thisExe.GetManifestResourceStream(strTitulo & ".1.2.31.1.sql")
 
             ' This check is what makes every script optional. A build that leaves a script out
             ' still runs all the others in the same order.
-            If Not image Is Nothing Then
+            If Not scriptStream Is Nothing Then
                 ' The StreamReader uses its defaults: it detects the encoding from a byte-order
                 ' mark and falls back to UTF-8. A script saved in another encoding without a BOM
                 ' may have its accented characters read wrongly.
-                sr = New StreamReader(image)
+                sr = New StreamReader(scriptStream)
                 consulta = sr.ReadToEnd()
                 ' The stream is read completely and closed before the script is executed. The
                 ' resource is therefore not held open while the database call runs. Closing the
@@ -63,10 +63,10 @@ Public Class Atualiza_Procedures
                 CnBanco.Execute(consulta)
             End If
 
-            image = thisExe.GetManifestResourceStream(strTitulo & ".1.2.31.2.sql")
+            scriptStream = thisExe.GetManifestResourceStream(strTitulo & ".1.2.31.2.sql")
 
-            If Not image Is Nothing Then
-                sr = New StreamReader(image)
+            If Not scriptStream Is Nothing Then
+                sr = New StreamReader(scriptStream)
                 consulta = sr.ReadToEnd()
                 sr.Close()
                 frm_Principal.st_Status.Text = "Atualizando Sistema - Routine Sp_get_codigo_externo"
@@ -74,10 +74,10 @@ Public Class Atualiza_Procedures
                 CnBanco.Execute(consulta)
             End If
 
-            image = thisExe.GetManifestResourceStream(strTitulo & ".1.2.31.3.sql")
+            scriptStream = thisExe.GetManifestResourceStream(strTitulo & ".1.2.31.3.sql")
 
-            If Not image Is Nothing Then
-                sr = New StreamReader(image)
+            If Not scriptStream Is Nothing Then
+                sr = New StreamReader(scriptStream)
                 consulta = sr.ReadToEnd()
                 sr.Close()
                 frm_Principal.st_Status.Text = "Atualizando Sistema - Routine SpUpdateCadArt"
@@ -85,10 +85,10 @@ Public Class Atualiza_Procedures
                 CnBanco.Execute(consulta)
             End If
 
-            image = thisExe.GetManifestResourceStream(strTitulo & ".1.2.31.4.sql")
+            scriptStream = thisExe.GetManifestResourceStream(strTitulo & ".1.2.31.4.sql")
 
-            If Not image Is Nothing Then
-                sr = New StreamReader(image)
+            If Not scriptStream Is Nothing Then
+                sr = New StreamReader(scriptStream)
                 consulta = sr.ReadToEnd()
                 sr.Close()
                 frm_Principal.st_Status.Text = "Atualizando Sistema - Routine SpUpdateCorreta"
@@ -96,10 +96,10 @@ Public Class Atualiza_Procedures
                 CnBanco.Execute(consulta)
             End If
 
-            image = thisExe.GetManifestResourceStream(strTitulo & ".1.2.31.5.sql")
+            scriptStream = thisExe.GetManifestResourceStream(strTitulo & ".1.2.31.5.sql")
 
-            If Not image Is Nothing Then
-                sr = New StreamReader(image)
+            If Not scriptStream Is Nothing Then
+                sr = New StreamReader(scriptStream)
                 consulta = sr.ReadToEnd()
                 sr.Close()
                 frm_Principal.st_Status.Text = "Atualizando Sistema - Routine Sp_CadRodovia"
@@ -107,10 +107,10 @@ Public Class Atualiza_Procedures
                 CnBanco.Execute(consulta)
             End If
 
-            image = thisExe.GetManifestResourceStream(strTitulo & ".1.2.31.6.sql")
+            scriptStream = thisExe.GetManifestResourceStream(strTitulo & ".1.2.31.6.sql")
 
-            If Not image Is Nothing Then
-                sr = New StreamReader(image)
+            If Not scriptStream Is Nothing Then
+                sr = New StreamReader(scriptStream)
                 consulta = sr.ReadToEnd()
                 sr.Close()
                 frm_Principal.st_Status.Text = "Atualizando Sistema - Routine Sp_up_Alca"
@@ -118,10 +118,10 @@ Public Class Atualiza_Procedures
                 CnBanco.Execute(consulta)
             End If
 
-            image = thisExe.GetManifestResourceStream(strTitulo & ".1.2.31.7.sql")
+            scriptStream = thisExe.GetManifestResourceStream(strTitulo & ".1.2.31.7.sql")
 
-            If Not image Is Nothing Then
-                sr = New StreamReader(image)
+            If Not scriptStream Is Nothing Then
+                sr = New StreamReader(scriptStream)
                 consulta = sr.ReadToEnd()
                 sr.Close()
                 frm_Principal.st_Status.Text = "Atualizando Sistema - Routine Sp_InsertTmpDebtos"
@@ -129,10 +129,10 @@ Public Class Atualiza_Procedures
                 CnBanco.Execute(consulta)
             End If
 
-            image = thisExe.GetManifestResourceStream(strTitulo & ".1.2.31.8.sql")
+            scriptStream = thisExe.GetManifestResourceStream(strTitulo & ".1.2.31.8.sql")
 
-            If Not image Is Nothing Then
-                sr = New StreamReader(image)
+            If Not scriptStream Is Nothing Then
+                sr = New StreamReader(scriptStream)
                 consulta = sr.ReadToEnd()
                 sr.Close()
                 frm_Principal.st_Status.Text = "Atualizando Sistema - Routine Sp_up_infracao"
@@ -140,10 +140,10 @@ Public Class Atualiza_Procedures
                 CnBanco.Execute(consulta)
             End If
 
-            image = thisExe.GetManifestResourceStream(strTitulo & ".1.2.31.9.sql")
+            scriptStream = thisExe.GetManifestResourceStream(strTitulo & ".1.2.31.9.sql")
 
-            If Not image Is Nothing Then
-                sr = New StreamReader(image)
+            If Not scriptStream Is Nothing Then
+                sr = New StreamReader(scriptStream)
                 consulta = sr.ReadToEnd()
                 sr.Close()
                 frm_Principal.st_Status.Text = "Atualizando Sistema - Routine Sp_up_nota_fiscal_serie"
@@ -151,10 +151,10 @@ Public Class Atualiza_Procedures
                 CnBanco.Execute(consulta)
             End If
 
-            image = thisExe.GetManifestResourceStream(strTitulo & ".1.2.32.0.sql")
+            scriptStream = thisExe.GetManifestResourceStream(strTitulo & ".1.2.32.0.sql")
 
-            If Not image Is Nothing Then
-                sr = New StreamReader(image)
+            If Not scriptStream Is Nothing Then
+                sr = New StreamReader(scriptStream)
                 consulta = sr.ReadToEnd()
                 sr.Close()
                 frm_Principal.st_Status.Text = "Atualizando Sistema - Routine Sp_upd_ace1030"
@@ -162,10 +162,10 @@ Public Class Atualiza_Procedures
                 CnBanco.Execute(consulta)
             End If
 
-            image = thisExe.GetManifestResourceStream(strTitulo & ".1.2.32.1.sql")
+            scriptStream = thisExe.GetManifestResourceStream(strTitulo & ".1.2.32.1.sql")
 
-            If Not image Is Nothing Then
-                sr = New StreamReader(image)
+            If Not scriptStream Is Nothing Then
+                sr = New StreamReader(scriptStream)
                 consulta = sr.ReadToEnd()
                 sr.Close()
                 frm_Principal.st_Status.Text = "Atualizando Sistema - Routine Sp_insert_Local"
@@ -173,10 +173,10 @@ Public Class Atualiza_Procedures
                 CnBanco.Execute(consulta)
             End If
 
-            image = thisExe.GetManifestResourceStream(strTitulo & ".1.2.32.2.sql")
+            scriptStream = thisExe.GetManifestResourceStream(strTitulo & ".1.2.32.2.sql")
 
-            If Not image Is Nothing Then
-                sr = New StreamReader(image)
+            If Not scriptStream Is Nothing Then
+                sr = New StreamReader(scriptStream)
                 consulta = sr.ReadToEnd()
                 sr.Close()
                 frm_Principal.st_Status.Text = "Atualizando Sistema - Routine Sp_UpdateTableLocal"
@@ -184,10 +184,10 @@ Public Class Atualiza_Procedures
                 CnBanco.Execute(consulta)
             End If
 
-            image = thisExe.GetManifestResourceStream(strTitulo & ".1.2.32.3.sql")
+            scriptStream = thisExe.GetManifestResourceStream(strTitulo & ".1.2.32.3.sql")
 
-            If Not image Is Nothing Then
-                sr = New StreamReader(image)
+            If Not scriptStream Is Nothing Then
+                sr = New StreamReader(scriptStream)
                 consulta = sr.ReadToEnd()
                 sr.Close()
                 frm_Principal.st_Status.Text = "Atualizando Sistema - Routine Sp_Up_Local"
@@ -195,10 +195,10 @@ Public Class Atualiza_Procedures
                 CnBanco.Execute(consulta)
             End If
 
-            image = thisExe.GetManifestResourceStream(strTitulo & ".1.2.32.4.sql")
+            scriptStream = thisExe.GetManifestResourceStream(strTitulo & ".1.2.32.4.sql")
 
-            If Not image Is Nothing Then
-                sr = New StreamReader(image)
+            If Not scriptStream Is Nothing Then
+                sr = New StreamReader(scriptStream)
                 consulta = sr.ReadToEnd()
                 sr.Close()
                 frm_Principal.st_Status.Text = "Atualizando Sistema - Routine Sp_Up_parametro_nota_fiscal_serie"
@@ -206,10 +206,10 @@ Public Class Atualiza_Procedures
                 CnBanco.Execute(consulta)
             End If
 
-            image = thisExe.GetManifestResourceStream(strTitulo & ".1.2.32.5.sql")
+            scriptStream = thisExe.GetManifestResourceStream(strTitulo & ".1.2.32.5.sql")
 
-            If Not image Is Nothing Then
-                sr = New StreamReader(image)
+            If Not scriptStream Is Nothing Then
+                sr = New StreamReader(scriptStream)
                 consulta = sr.ReadToEnd()
                 sr.Close()
                 frm_Principal.st_Status.Text = "Atualizando Sistema - Routine Sp_sel_parametro_nota_fiscal_serie"
@@ -217,10 +217,10 @@ Public Class Atualiza_Procedures
                 CnBanco.Execute(consulta)
             End If
 
-            image = thisExe.GetManifestResourceStream(strTitulo & ".1.2.32.6.sql")
+            scriptStream = thisExe.GetManifestResourceStream(strTitulo & ".1.2.32.6.sql")
 
-            If Not image Is Nothing Then
-                sr = New StreamReader(image)
+            If Not scriptStream Is Nothing Then
+                sr = New StreamReader(scriptStream)
                 consulta = sr.ReadToEnd()
                 sr.Close()
                 frm_Principal.st_Status.Text = "Atualizando Sistema - Routine Sp_Insert_Move_Porto_Outro"
@@ -228,10 +228,10 @@ Public Class Atualiza_Procedures
                 CnBanco.Execute(consulta)
             End If
 
-            image = thisExe.GetManifestResourceStream(strTitulo & ".1.2.32.7.sql")
+            scriptStream = thisExe.GetManifestResourceStream(strTitulo & ".1.2.32.7.sql")
 
-            If Not image Is Nothing Then
-                sr = New StreamReader(image)
+            If Not scriptStream Is Nothing Then
+                sr = New StreamReader(scriptStream)
                 consulta = sr.ReadToEnd()
                 sr.Close()
                 frm_Principal.st_Status.Text = "Atualizando Sistema - Routine Sp_salva_parametro_registra_placa"
@@ -239,10 +239,10 @@ Public Class Atualiza_Procedures
                 CnBanco.Execute(consulta)
             End If
 
-            image = thisExe.GetManifestResourceStream(strTitulo & ".1.2.32.8.sql")
+            scriptStream = thisExe.GetManifestResourceStream(strTitulo & ".1.2.32.8.sql")
 
-            If Not image Is Nothing Then
-                sr = New StreamReader(image)
+            If Not scriptStream Is Nothing Then
+                sr = New StreamReader(scriptStream)
                 consulta = sr.ReadToEnd()
                 sr.Close()
                 ' The status text and the resource name are kept separately in each block. Copying
@@ -253,10 +253,10 @@ Public Class Atualiza_Procedures
                 CnBanco.Execute(consulta)
             End If
 
-            image = thisExe.GetManifestResourceStream(strTitulo & ".1.2.33.0.sql")
+            scriptStream = thisExe.GetManifestResourceStream(strTitulo & ".1.2.33.0.sql")
 
-            If Not image Is Nothing Then
-                sr = New StreamReader(image)
+            If Not scriptStream Is Nothing Then
+                sr = New StreamReader(scriptStream)
                 consulta = sr.ReadToEnd()
                 sr.Close()
                 frm_Principal.st_Status.Text = "Atualizando Sistema - Routine Sp_Update_DUtoCooperado"
@@ -264,10 +264,10 @@ Public Class Atualiza_Procedures
                 CnBanco.Execute(consulta)
             End If
 
-            image = thisExe.GetManifestResourceStream(strTitulo & ".1.2.33.1.sql")
+            scriptStream = thisExe.GetManifestResourceStream(strTitulo & ".1.2.33.1.sql")
 
-            If Not image Is Nothing Then
-                sr = New StreamReader(image)
+            If Not scriptStream Is Nothing Then
+                sr = New StreamReader(scriptStream)
                 consulta = sr.ReadToEnd()
                 sr.Close()
                 frm_Principal.st_Status.Text = "Atualizando Sistema - Routine Sp_Dados_DUFinalizada"
@@ -275,10 +275,10 @@ Public Class Atualiza_Procedures
                 CnBanco.Execute(consulta)
             End If
 
-            image = thisExe.GetManifestResourceStream(strTitulo & ".1.2.33.2.sql")
+            scriptStream = thisExe.GetManifestResourceStream(strTitulo & ".1.2.33.2.sql")
 
-            If Not image Is Nothing Then
-                sr = New StreamReader(image)
+            If Not scriptStream Is Nothing Then
+                sr = New StreamReader(scriptStream)
                 consulta = sr.ReadToEnd()
                 sr.Close()
                 frm_Principal.st_Status.Text = "Atualizando Sistema - Routine Sp_up_Local"
@@ -286,10 +286,10 @@ Public Class Atualiza_Procedures
                 CnBanco.Execute(consulta)
             End If
 
-            image = thisExe.GetManifestResourceStream(strTitulo & ".1.2.33.3.sql")
+            scriptStream = thisExe.GetManifestResourceStream(strTitulo & ".1.2.33.3.sql")
 
-            If Not image Is Nothing Then
-                sr = New StreamReader(image)
+            If Not scriptStream Is Nothing Then
+                sr = New StreamReader(scriptStream)
                 consulta = sr.ReadToEnd()
                 sr.Close()
                 frm_Principal.st_Status.Text = "Atualizando Sistema - Routine Sp_MovimentaMercadoria"
@@ -297,10 +297,10 @@ Public Class Atualiza_Procedures
                 CnBanco.Execute(consulta)
             End If
 
-            image = thisExe.GetManifestResourceStream(strTitulo & ".1.2.33.4.sql")
+            scriptStream = thisExe.GetManifestResourceStream(strTitulo & ".1.2.33.4.sql")
 
-            If Not image Is Nothing Then
-                sr = New StreamReader(image)
+            If Not scriptStream Is Nothing Then
+                sr = New StreamReader(scriptStream)
                 consulta = sr.ReadToEnd()
                 sr.Close()
                 frm_Principal.st_Status.Text = "Atualizando Sistema - Routine Sp_excluirMovArm"
@@ -308,10 +308,10 @@ Public Class Atualiza_Procedures
                 CnBanco.Execute(consulta)
             End If
 
-            image = thisExe.GetManifestResourceStream(strTitulo & ".1.2.33.5.sql")
+            scriptStream = thisExe.GetManifestResourceStream(strTitulo & ".1.2.33.5.sql")
 
-            If Not image Is Nothing Then
-                sr = New StreamReader(image)
+            If Not scriptStream Is Nothing Then
+                sr = New StreamReader(scriptStream)
                 consulta = sr.ReadToEnd()
                 sr.Close()
                 frm_Principal.st_Status.Text = "Atualizando Sistema - Routine Sp_salva_parametro_SMS"
@@ -319,10 +319,10 @@ Public Class Atualiza_Procedures
                 CnBanco.Execute(consulta)
             End If
 
-            image = thisExe.GetManifestResourceStream(strTitulo & ".1.2.33.6.sql")
+            scriptStream = thisExe.GetManifestResourceStream(strTitulo & ".1.2.33.6.sql")
 
-            If Not image Is Nothing Then
-                sr = New StreamReader(image)
+            If Not scriptStream Is Nothing Then
+                sr = New StreamReader(scriptStream)
                 consulta = sr.ReadToEnd()
                 sr.Close()
                 frm_Principal.st_Status.Text = "Atualizando Sistema - Routine Sp_up_parametro_sms"
@@ -330,10 +330,10 @@ Public Class Atualiza_Procedures
                 CnBanco.Execute(consulta)
             End If
 
-            image = thisExe.GetManifestResourceStream(strTitulo & ".1.2.33.7.sql")
+            scriptStream = thisExe.GetManifestResourceStream(strTitulo & ".1.2.33.7.sql")
 
-            If Not image Is Nothing Then
-                sr = New StreamReader(image)
+            If Not scriptStream Is Nothing Then
+                sr = New StreamReader(scriptStream)
                 consulta = sr.ReadToEnd()
                 sr.Close()
                 frm_Principal.st_Status.Text = "Atualizando Sistema - Routine Sp_UpdateTableParametros_SMS"
@@ -341,10 +341,10 @@ Public Class Atualiza_Procedures
                 CnBanco.Execute(consulta)
             End If
 
-            image = thisExe.GetManifestResourceStream(strTitulo & ".1.2.34.0.sql")
+            scriptStream = thisExe.GetManifestResourceStream(strTitulo & ".1.2.34.0.sql")
 
-            If Not image Is Nothing Then
-                sr = New StreamReader(image)
+            If Not scriptStream Is Nothing Then
+                sr = New StreamReader(scriptStream)
                 consulta = sr.ReadToEnd()
                 sr.Close()
                 frm_Principal.st_Status.Text = "Atualizando Sistema - Routine Sp_Up_processada_s_mensagem"
@@ -352,10 +352,10 @@ Public Class Atualiza_Procedures
                 CnBanco.Execute(consulta)
             End If
 
-            image = thisExe.GetManifestResourceStream(strTitulo & ".1.2.34.1.sql")
+            scriptStream = thisExe.GetManifestResourceStream(strTitulo & ".1.2.34.1.sql")
 
-            If Not image Is Nothing Then
-                sr = New StreamReader(image)
+            If Not scriptStream Is Nothing Then
+                sr = New StreamReader(scriptStream)
                 consulta = sr.ReadToEnd()
                 sr.Close()
                 frm_Principal.st_Status.Text = "Atualizando Sistema - Routine Sp_up_parametro_fil_pallet"
@@ -363,10 +363,10 @@ Public Class Atualiza_Procedures
                 CnBanco.Execute(consulta)
             End If
 
-            image = thisExe.GetManifestResourceStream(strTitulo & ".1.2.34.2.sql")
+            scriptStream = thisExe.GetManifestResourceStream(strTitulo & ".1.2.34.2.sql")
 
-            If Not image Is Nothing Then
-                sr = New StreamReader(image)
+            If Not scriptStream Is Nothing Then
+                sr = New StreamReader(scriptStream)
                 consulta = sr.ReadToEnd()
                 sr.Close()
                 frm_Principal.st_Status.Text = "Atualizando Sistema - Routine Sp_delArmMov"
@@ -374,10 +374,10 @@ Public Class Atualiza_Procedures
                 CnBanco.Execute(consulta)
             End If
 
-            image = thisExe.GetManifestResourceStream(strTitulo & ".1.2.34.3.sql")
+            scriptStream = thisExe.GetManifestResourceStream(strTitulo & ".1.2.34.3.sql")
 
-            If Not image Is Nothing Then
-                sr = New StreamReader(image)
+            If Not scriptStream Is Nothing Then
+                sr = New StreamReader(scriptStream)
                 consulta = sr.ReadToEnd()
                 sr.Close()
                 frm_Principal.st_Status.Text = "Atualizando Sistema - Routine Sp_getPallet"
@@ -385,10 +385,10 @@ Public Class Atualiza_Procedures
                 CnBanco.Execute(consulta)
             End If
 
-            image = thisExe.GetManifestResourceStream(strTitulo & ".1.2.34.4.sql")
+            scriptStream = thisExe.GetManifestResourceStream(strTitulo & ".1.2.34.4.sql")
 
-            If Not image Is Nothing Then
-                sr = New StreamReader(image)
+            If Not scriptStream Is Nothing Then
+                sr = New StreamReader(scriptStream)
                 consulta = sr.ReadToEnd()
                 sr.Close()
                 frm_Principal.st_Status.Text = "Atualizando Sistema - Routine Sp_savePallet_movArm"
@@ -396,10 +396,10 @@ Public Class Atualiza_Procedures
                 CnBanco.Execute(consulta)
             End If
 
-            image = thisExe.GetManifestResourceStream(strTitulo & ".1.2.34.5.sql")
+            scriptStream = thisExe.GetManifestResourceStream(strTitulo & ".1.2.34.5.sql")
 
-            If Not image Is Nothing Then
-                sr = New StreamReader(image)
+            If Not scriptStream Is Nothing Then
+                sr = New StreamReader(scriptStream)
                 consulta = sr.ReadToEnd()
                 sr.Close()
                 frm_Principal.st_Status.Text = "Atualizando Sistema - Routine Sp_getCat181FromPallet"
@@ -407,10 +407,10 @@ Public Class Atualiza_Procedures
                 CnBanco.Execute(consulta)
             End If
 
-            image = thisExe.GetManifestResourceStream(strTitulo & ".1.2.34.6.sql")
+            scriptStream = thisExe.GetManifestResourceStream(strTitulo & ".1.2.34.6.sql")
 
-            If Not image Is Nothing Then
-                sr = New StreamReader(image)
+            If Not scriptStream Is Nothing Then
+                sr = New StreamReader(scriptStream)
                 consulta = sr.ReadToEnd()
                 sr.Close()
                 frm_Principal.st_Status.Text = "Atualizando Sistema - Routine Sp_getCatArmFromPallet"
@@ -418,10 +418,10 @@ Public Class Atualiza_Procedures
                 CnBanco.Execute(consulta)
             End If
 
-            image = thisExe.GetManifestResourceStream(strTitulo & ".1.2.34.7.sql")
+            scriptStream = thisExe.GetManifestResourceStream(strTitulo & ".1.2.34.7.sql")
 
-            If Not image Is Nothing Then
-                sr = New StreamReader(image)
+            If Not scriptStream Is Nothing Then
+                sr = New StreamReader(scriptStream)
                 consulta = sr.ReadToEnd()
                 sr.Close()
                 frm_Principal.st_Status.Text = "Atualizando Sistema - Routine Sp_getPalletInMovArm"
@@ -429,10 +429,10 @@ Public Class Atualiza_Procedures
                 CnBanco.Execute(consulta)
             End If
 
-            image = thisExe.GetManifestResourceStream(strTitulo & ".1.2.34.8.sql")
+            scriptStream = thisExe.GetManifestResourceStream(strTitulo & ".1.2.34.8.sql")
 
-            If Not image Is Nothing Then
-                sr = New StreamReader(image)
+            If Not scriptStream Is Nothing Then
+                sr = New StreamReader(scriptStream)
                 consulta = sr.ReadToEnd()
                 sr.Close()
                 frm_Principal.st_Status.Text = "Atualizando Sistema - Routine Sp_savePallet"
@@ -440,10 +440,10 @@ Public Class Atualiza_Procedures
                 CnBanco.Execute(consulta)
             End If
 
-            image = thisExe.GetManifestResourceStream(strTitulo & ".1.2.34.9.sql")
+            scriptStream = thisExe.GetManifestResourceStream(strTitulo & ".1.2.34.9.sql")
 
-            If Not image Is Nothing Then
-                sr = New StreamReader(image)
+            If Not scriptStream Is Nothing Then
+                sr = New StreamReader(scriptStream)
                 consulta = sr.ReadToEnd()
                 sr.Close()
                 frm_Principal.st_Status.Text = "Atualizando Sistema - Routine Sp_sel_parametro_armazenagem_corp_refrig"
@@ -451,10 +451,10 @@ Public Class Atualiza_Procedures
                 CnBanco.Execute(consulta)
             End If
 
-            image = thisExe.GetManifestResourceStream(strTitulo & ".1.2.35.0.sql")
+            scriptStream = thisExe.GetManifestResourceStream(strTitulo & ".1.2.35.0.sql")
 
-            If Not image Is Nothing Then
-                sr = New StreamReader(image)
+            If Not scriptStream Is Nothing Then
+                sr = New StreamReader(scriptStream)
                 consulta = sr.ReadToEnd()
                 sr.Close()
                 frm_Principal.st_Status.Text = "Atualizando Sistema - Routine Sp_canc_a090_processada"
@@ -462,10 +462,10 @@ Public Class Atualiza_Procedures
                 CnBanco.Execute(consulta)
             End If
 
-            image = thisExe.GetManifestResourceStream(strTitulo & ".1.2.35.1.sql")
+            scriptStream = thisExe.GetManifestResourceStream(strTitulo & ".1.2.35.1.sql")
 
-            If Not image Is Nothing Then
-                sr = New StreamReader(image)
+            If Not scriptStream Is Nothing Then
+                sr = New StreamReader(scriptStream)
                 consulta = sr.ReadToEnd()
                 sr.Close()
                 frm_Principal.st_Status.Text = "Atualizando Sistema - Routine Sp_up_fim_expurgo_p2_pl_ped"
