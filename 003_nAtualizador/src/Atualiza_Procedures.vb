@@ -27,7 +27,7 @@ Public Class Atualiza_Procedures
             thisExe = System.Reflection.Assembly.GetEntryAssembly()
             ' The assembly name is the prefix of every resource name. For an assembly named "X",
             ' the first script is looked up as "X.1.2.31.1.sql".
-            Dim strTitulo As String = thisExe.GetName().Name.ToString
+            Dim strTitulo As String = thisExe.GetName().Name
             Dim sr As StreamReader
             Dim scriptStream As System.IO.Stream
             Dim consulta As String = ""
