@@ -91,9 +91,9 @@ Public Class frm_Login_Configuracao
                 For I As Integer = 0 To xmlConfiguracao.ChildNodes.Count - 1
                     ' These indexes match the order in which the file is written. An XML comment
                     ' inside Atualizador would shift them.
-                    Me.txt_URL.Text = xmlConfiguracao.ChildNodes.Item(0).InnerText.ToString
-                    Me.txt_DirMivorio.Text = xmlConfiguracao.ChildNodes.Item(1).InnerText.ToString
-                    Me.txt_DirBackup_Mivorio.Text = xmlConfiguracao.ChildNodes.Item(2).InnerText.ToString
+                    Me.txt_URL.Text = xmlConfiguracao.ChildNodes.Item(0).InnerText
+                    Me.txt_DirMivorio.Text = xmlConfiguracao.ChildNodes.Item(1).InnerText
+                    Me.txt_DirBackup_Mivorio.Text = xmlConfiguracao.ChildNodes.Item(2).InnerText
                 Next
             End If
         Catch ex As Exception
