@@ -163,22 +163,13 @@ Public Class LctoCtbQE : Implements ILctoCtbQE
             Select Case NovoLcto.TipoLancamento
                 Case TipoDeLancamento.Dobrado
                     ' Dobrado
-                    Dim QtdE As Integer = Me.Dobrados.Count
                     Me.Dobrados.Add(NovoLcto)
-
-                    QtdE = Me.Dobrados.Count
                 Case TipoDeLancamento.Credito
                     ' Credito
-                    Dim QtdE As Integer = Me.Creditos.Count
                     Me.Creditos.Add(NovoLcto)
-
-                    QtdE = Me.Creditos.Count
                 Case TipoDeLancamento.Debito
                     ' Debito
-                    Dim QtdE As Integer = Me.Debitos.Count
                     Me.Debitos.Add(NovoLcto)
-
-                    QtdE = Me.Debitos.Count
             End Select
         Catch ex As Exception
             Dim st As New StackTrace(True)
