@@ -172,8 +172,7 @@ Public Class LctoCtbQE : Implements ILctoCtbQE
                     Me.Debitos.Add(NovoLcto)
             End Select
         Catch ex As Exception
-            Dim st As New StackTrace(True)
-            st = New StackTrace(ex, True)
+            Dim st As New StackTrace(ex, True)
             Throw New Exception("Ocorreu um erro inesperado em " & MethodInfo.GetCurrentMethod().Module.ToString & "." & vbCrLf & "Ao executar o método: " & GetType(LctoCtbQE).Name & "." & MethodInfo.GetCurrentMethod().Name.ToString & " foi obtido o seguinte retorno: '" & ex.Message & "'" & " Linha: " & st.GetFrame(0).GetFileLineNumber().ToString, ex)
         End Try
 
@@ -193,8 +192,7 @@ Public Class LctoCtbQE : Implements ILctoCtbQE
             Me.Debitos.Clear()
             Me.Dobrados.Clear()
         Catch ex As Exception
-            Dim st As New StackTrace(True)
-            st = New StackTrace(ex, True)
+            Dim st As New StackTrace(ex, True)
             Throw New Exception("Ocorreu um erro inesperado em " & MethodInfo.GetCurrentMethod().Module.ToString & "." & vbCrLf & "Ao executar o método: " & GetType(LctoCtbQE).Name & "." & MethodInfo.GetCurrentMethod().Name.ToString & " foi obtido o seguinte retorno: '" & ex.Message & "'" & " Linha: " & st.GetFrame(0).GetFileLineNumber().ToString, ex)
         End Try
     End Sub
