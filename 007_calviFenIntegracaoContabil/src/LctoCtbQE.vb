@@ -129,7 +129,7 @@ Public Class LctoCtbQE : Implements ILctoCtbQE
             ' Frame 0 is where the exception was thrown. Its line number is 0 when no debug
             ' symbols are available.
             st = New StackTrace(ex, True)
-            Throw New Exception("Ocorreu um erro inesperado em " & MethodInfo.GetCurrentMethod().Module.ToString & "." & vbCrLf & "Ao executar o método: " & GetType(LctoCtbQE).Name & "." & MethodInfo.GetCurrentMethod().Name.ToString & " foi obtido o seguinte retorno: 'Ocorreu um erro ao tentar calcular o valor dos lançamentos.'" & " Linha: " & st.GetFrame(0).GetFileLineNumber().ToString, ex)
+            Throw New Exception("Ocorreu um erro inesperado em " & MethodInfo.GetCurrentMethod().Module.ToString & "." & vbCrLf & "Ao executar o método: " & GetType(LctoCtbQE).Name & "." & MethodInfo.GetCurrentMethod().Name & " foi obtido o seguinte retorno: 'Ocorreu um erro ao tentar calcular o valor dos lançamentos.'" & " Linha: " & st.GetFrame(0).GetFileLineNumber().ToString, ex)
 
         End Try
 
@@ -173,7 +173,7 @@ Public Class LctoCtbQE : Implements ILctoCtbQE
             End Select
         Catch ex As Exception
             Dim st As New StackTrace(ex, True)
-            Throw New Exception("Ocorreu um erro inesperado em " & MethodInfo.GetCurrentMethod().Module.ToString & "." & vbCrLf & "Ao executar o método: " & GetType(LctoCtbQE).Name & "." & MethodInfo.GetCurrentMethod().Name.ToString & " foi obtido o seguinte retorno: '" & ex.Message & "'" & " Linha: " & st.GetFrame(0).GetFileLineNumber().ToString, ex)
+            Throw New Exception("Ocorreu um erro inesperado em " & MethodInfo.GetCurrentMethod().Module.ToString & "." & vbCrLf & "Ao executar o método: " & GetType(LctoCtbQE).Name & "." & MethodInfo.GetCurrentMethod().Name & " foi obtido o seguinte retorno: '" & ex.Message & "'" & " Linha: " & st.GetFrame(0).GetFileLineNumber().ToString, ex)
         End Try
 
     End Sub
@@ -193,7 +193,7 @@ Public Class LctoCtbQE : Implements ILctoCtbQE
             Me.Dobrados.Clear()
         Catch ex As Exception
             Dim st As New StackTrace(ex, True)
-            Throw New Exception("Ocorreu um erro inesperado em " & MethodInfo.GetCurrentMethod().Module.ToString & "." & vbCrLf & "Ao executar o método: " & GetType(LctoCtbQE).Name & "." & MethodInfo.GetCurrentMethod().Name.ToString & " foi obtido o seguinte retorno: '" & ex.Message & "'" & " Linha: " & st.GetFrame(0).GetFileLineNumber().ToString, ex)
+            Throw New Exception("Ocorreu um erro inesperado em " & MethodInfo.GetCurrentMethod().Module.ToString & "." & vbCrLf & "Ao executar o método: " & GetType(LctoCtbQE).Name & "." & MethodInfo.GetCurrentMethod().Name & " foi obtido o seguinte retorno: '" & ex.Message & "'" & " Linha: " & st.GetFrame(0).GetFileLineNumber().ToString, ex)
         End Try
     End Sub
 
@@ -218,7 +218,7 @@ Public Class LctoCtbQE : Implements ILctoCtbQE
             End Select
         Catch ex As Exception
             st = New StackTrace(ex, True)
-            Throw New Exception("Ocorreu um erro inesperado em " & MethodInfo.GetCurrentMethod().Module.ToString & "." & vbCrLf & "Ao executar o método: " & GetType(LctoCtbQE).Name & "." & MethodInfo.GetCurrentMethod().Name.ToString & " foi obtido o seguinte retorno: 'Ocorreu um erro ao tentar remover o Lançamento: " & Lancamento.Cd_Lancamento & "' " & ex.Message & " Linha: " & st.GetFrame(0).GetFileLineNumber().ToString, ex)
+            Throw New Exception("Ocorreu um erro inesperado em " & MethodInfo.GetCurrentMethod().Module.ToString & "." & vbCrLf & "Ao executar o método: " & GetType(LctoCtbQE).Name & "." & MethodInfo.GetCurrentMethod().Name & " foi obtido o seguinte retorno: 'Ocorreu um erro ao tentar remover o Lançamento: " & Lancamento.Cd_Lancamento & "' " & ex.Message & " Linha: " & st.GetFrame(0).GetFileLineNumber().ToString, ex)
         End Try
     End Sub
 
@@ -251,7 +251,7 @@ Public Class LctoCtbQE : Implements ILctoCtbQE
         Catch ex As Exception
 
             st = New StackTrace(ex, True)
-            Throw New Exception("Ocorreu um erro inesperado em " & MethodInfo.GetCurrentMethod().Module.ToString & "." & vbCrLf & "Ao executar o método: " & GetType(LctoCtbQE).Name & "." & MethodInfo.GetCurrentMethod().Name.ToString & " foi obtido o seguinte retorno: 'Ocorreu um erro ao tentar remover os" & If(String.IsNullOrEmpty(Tl), " lancamentos. ", " " & Tl) & ex.Message & "' Linha: " & st.GetFrame(0).GetFileLineNumber.ToString, ex)
+            Throw New Exception("Ocorreu um erro inesperado em " & MethodInfo.GetCurrentMethod().Module.ToString & "." & vbCrLf & "Ao executar o método: " & GetType(LctoCtbQE).Name & "." & MethodInfo.GetCurrentMethod().Name & " foi obtido o seguinte retorno: 'Ocorreu um erro ao tentar remover os" & If(String.IsNullOrEmpty(Tl), " lancamentos. ", " " & Tl) & ex.Message & "' Linha: " & st.GetFrame(0).GetFileLineNumber.ToString, ex)
 
         End Try
     End Sub

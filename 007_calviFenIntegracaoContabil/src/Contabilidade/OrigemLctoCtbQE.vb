@@ -64,7 +64,7 @@ Namespace Contabilidade
                 Dim _STrace = New StackTrace(True)
                 _STrace = New StackTrace(ex, True)
 
-                Throw New Exception("Ocorreu um erro inesperado em " & MethodInfo.GetCurrentMethod().Module.ToString() & "." & vbCrLf & "Ao executar o método: " & GetType(OrigemLctoCtbQE).Name & "." & MethodInfo.GetCurrentMethod().Name.ToString & " foi obtido o seguinte retorno: '" & ex.Message & "' Linha: " & _STrace.GetFrame(0).GetFileLineNumber().ToString(), ex)
+                Throw New Exception("Ocorreu um erro inesperado em " & MethodInfo.GetCurrentMethod().Module.ToString() & "." & vbCrLf & "Ao executar o método: " & GetType(OrigemLctoCtbQE).Name & "." & MethodInfo.GetCurrentMethod().Name & " foi obtido o seguinte retorno: '" & ex.Message & "' Linha: " & _STrace.GetFrame(0).GetFileLineNumber().ToString(), ex)
 
             End Try
             Return _Retorno
@@ -94,7 +94,7 @@ Namespace Contabilidade
                 Dim _STrace = New StackTrace(True)
                 _STrace = New StackTrace(ex, True)
 
-                Throw New Exception("Ocorreu um erro inesperado em " & MethodInfo.GetCurrentMethod().Module.ToString() & "." & vbCrLf & "Ao executar o método: " & GetType(OrigemLctoCtbQE).Name & "." & MethodInfo.GetCurrentMethod().Name.ToString & " foi obtido o seguinte retorno: '" & ex.Message & "' Linha: " & _STrace.GetFrame(0).GetFileLineNumber().ToString(), ex)
+                Throw New Exception("Ocorreu um erro inesperado em " & MethodInfo.GetCurrentMethod().Module.ToString() & "." & vbCrLf & "Ao executar o método: " & GetType(OrigemLctoCtbQE).Name & "." & MethodInfo.GetCurrentMethod().Name & " foi obtido o seguinte retorno: '" & ex.Message & "' Linha: " & _STrace.GetFrame(0).GetFileLineNumber().ToString(), ex)
 
             End Try
 
