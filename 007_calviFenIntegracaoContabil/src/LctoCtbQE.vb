@@ -227,11 +227,11 @@ Public Class LctoCtbQE : Implements ILctoCtbQE
     ''' </summary>
     ''' <param name="ListaDeLancamentos"></param>
     Public Sub RemoverTodosLancamentos(ListaDeLancamentos As List(Of ILancamentoCtbQE)) Implements ILctoCtbQE.RemoverTodosLancamentos
-        Dim Tl As String = String.Empty
+        Dim DescricaoTipo As String = String.Empty
         Try
             ' Nothing or an empty list is refused with an exception.
             If IsNothing(ListaDeLancamentos) OrElse ListaDeLancamentos.Count <= 0 Then : Throw New Exception("Não Existem Lançamentos.") : End If
-            Tl = Tl.GetDescription(ListaDeLancamentos.FirstOrDefault.TipoLancamento)
+            DescricaoTipo = DescricaoTipo.GetDescription(ListaDeLancamentos.FirstOrDefault.TipoLancamento)
 
             ' Each entry passed is removed from the list for its own type. Indefinido
             ' entries leave every list untouched.
@@ -251,7 +251,7 @@ Public Class LctoCtbQE : Implements ILctoCtbQE
         Catch ex As Exception
 
             st = New StackTrace(ex, True)
-            Throw New Exception("Ocorreu um erro inesperado em " & MethodInfo.GetCurrentMethod().Module.ToString & "." & vbCrLf & "Ao executar o método: " & GetType(LctoCtbQE).Name & "." & MethodInfo.GetCurrentMethod().Name & " foi obtido o seguinte retorno: 'Ocorreu um erro ao tentar remover os" & If(String.IsNullOrEmpty(Tl), " lancamentos. ", " " & Tl) & ex.Message & "' Linha: " & st.GetFrame(0).GetFileLineNumber.ToString, ex)
+            Throw New Exception("Ocorreu um erro inesperado em " & MethodInfo.GetCurrentMethod().Module.ToString & "." & vbCrLf & "Ao executar o método: " & GetType(LctoCtbQE).Name & "." & MethodInfo.GetCurrentMethod().Name & " foi obtido o seguinte retorno: 'Ocorreu um erro ao tentar remover os" & If(String.IsNullOrEmpty(DescricaoTipo), " lancamentos. ", " " & DescricaoTipo) & ex.Message & "' Linha: " & st.GetFrame(0).GetFileLineNumber.ToString, ex)
 
         End Try
     End Sub
