@@ -61,8 +61,7 @@ Namespace Contabilidade
                 End Select
             Catch ex As Exception
 
-                Dim _STrace = New StackTrace(True)
-                _STrace = New StackTrace(ex, True)
+                Dim _STrace = New StackTrace(ex, True)
 
                 Throw New Exception("Ocorreu um erro inesperado em " & MethodInfo.GetCurrentMethod().Module.ToString() & "." & vbCrLf & "Ao executar o método: " & GetType(OrigemLctoCtbQE).Name & "." & MethodInfo.GetCurrentMethod().Name & " foi obtido o seguinte retorno: '" & ex.Message & "' Linha: " & _STrace.GetFrame(0).GetFileLineNumber().ToString(), ex)
 
@@ -91,8 +90,7 @@ Namespace Contabilidade
 
             Catch ex As Exception
 
-                Dim _STrace = New StackTrace(True)
-                _STrace = New StackTrace(ex, True)
+                Dim _STrace = New StackTrace(ex, True)
 
                 Throw New Exception("Ocorreu um erro inesperado em " & MethodInfo.GetCurrentMethod().Module.ToString() & "." & vbCrLf & "Ao executar o método: " & GetType(OrigemLctoCtbQE).Name & "." & MethodInfo.GetCurrentMethod().Name & " foi obtido o seguinte retorno: '" & ex.Message & "' Linha: " & _STrace.GetFrame(0).GetFileLineNumber().ToString(), ex)
 
