@@ -76,14 +76,10 @@ Namespace Contabilidade
         Public Shared Function ObterOrigem(CodigoOrigem As Integer) As OrigemLctoCtbQE
             Dim _Origem As New OrigemLctoCtbQE
 
-            Dim str As String = String.Empty
-
             Try
 
                 _Origem.Cd_Origem = CodigoOrigem
                 _Origem.Origem = CType(CodigoOrigem, OrigemDoLancamento)
-
-                str = str.GetDescription(_Origem.Origem)
 
                 _Origem.Descricao = _Origem.Descricao.GetDescription(_Origem.Origem)
                 _Origem.Abreviacao = ObterAbreviacao(_Origem.Origem)
