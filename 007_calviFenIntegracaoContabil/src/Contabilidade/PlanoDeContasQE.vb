@@ -62,7 +62,7 @@ Namespace Contabilidade
                 End Select
             Catch ex As Exception
                 st = New Diagnostics.StackTrace(ex, True)
-                Throw New Exception($"Ocorreu um erro inesperado em {Reflection.MethodBase.GetCurrentMethod.Module.ToString}.{ControlChars.NewLine}Ao executar o método: {GetType(PlanoEspecCtaCtb).Name}.{Reflection.MethodBase.GetCurrentMethod.Name.ToString}{ControlChars.NewLine}Linha: {st.GetFrame(0).GetFileLineNumber.ToString}", ex)
+                Throw New Exception($"Ocorreu um erro inesperado em {Reflection.MethodBase.GetCurrentMethod.Module.ToString}.{ControlChars.NewLine}Ao executar o método: {GetType(PlanoEspecCtaCtb).Name}.{Reflection.MethodBase.GetCurrentMethod.Name}{ControlChars.NewLine}Linha: {st.GetFrame(0).GetFileLineNumber.ToString}", ex)
             End Try
             Return ResultadoMetodo
         End Function
