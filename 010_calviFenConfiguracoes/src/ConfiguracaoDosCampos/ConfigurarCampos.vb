@@ -24,11 +24,10 @@ Public Class ConfigurarCampos
     Public Sub New(ByVal F As Form)
         Try
             Inicializar()
-            Dim listaCov As List(Of Control) = Obter_Controles(Of Control)(F)
             ' TabIndex is per parent, so numbers interleave across containers. A TabIndex 0
             ' textbox inside a panel sorts before a top-level TabIndex 1 button. OrderBy is
             ' stable, so ties keep depth-first order.
-            CamposDoFormulario = New List(Of Control)(listaCov.OrderBy(Function(ctrl) ctrl.TabIndex).ToList)
+            CamposDoFormulario = New List(Of Control)(Obter_Controles(Of Control)(F).OrderBy(Function(ctrl) ctrl.TabIndex).ToList)
 
 
             ' Obtém a Lista dos Campos Ordenados pela Ordem de Entrada().
