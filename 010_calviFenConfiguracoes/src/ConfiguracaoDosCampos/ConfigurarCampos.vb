@@ -21,17 +21,17 @@ Public Class ConfigurarCampos
 #End Region
 
 #Region "CONSTRUTOR"
-    Public Sub New(ByVal F As Form)
+    Public Sub New(ByVal Formulario As Form)
         Try
             Inicializar()
             ' TabIndex is per parent, so numbers interleave across containers. A TabIndex 0
             ' textbox inside a panel sorts before a top-level TabIndex 1 button. OrderBy is
             ' stable, so ties keep depth-first order.
-            CamposDoFormulario = New List(Of Control)(Obter_Controles(Of Control)(F).OrderBy(Function(ctrl) ctrl.TabIndex).ToList)
+            CamposDoFormulario = New List(Of Control)(Obter_Controles(Of Control)(Formulario).OrderBy(Function(ctrl) ctrl.TabIndex).ToList)
 
 
             ' Obtém a Lista dos Campos Ordenados pela Ordem de Entrada().
-            Dim ListaControles As List(Of Control) = Obter_Controles(Of Control)(F)
+            Dim ListaControles As List(Of Control) = Obter_Controles(Of Control)(Formulario)
             Dim ListaDeControles As List(Of Control) = ListaControles.OrderBy(Function(ctrl) ctrl.TabIndex).ToList
 
             ' Obtém os Controles Acessíveis.
