@@ -58,8 +58,7 @@ Public Module Configuracao
             Dim Ctrl As Control
             For Each Ctrl In ListaDeControles
                 If TypeName(Ctrl) = "Panel" Or TypeName(Ctrl) = "GroupBox" Or TypeName(Ctrl) = "PanelFlow" Or TypeName(Ctrl) = "TabControl" Or TypeName(Ctrl) = "TabPage" Or TypeName(Ctrl) = "FlowLayoutPanel" Then
-                    Dim ListaDeControles2 As List(Of Control) = Obter_Controles(Of Control)(Ctrl)
-                    Formatar_Controles(New List(Of Control)(ListaDeControles2.OrderBy(Function(ctrl1) ctrl1.TabIndex)))
+                    Formatar_Controles(New List(Of Control)(Obter_Controles(Of Control)(Ctrl).OrderBy(Function(ctrl1) ctrl1.TabIndex)))
                 Else
                     ' CObj makes member access late-bound, so .Items, .Image and similar resolve
                     ' per control type at runtime.
