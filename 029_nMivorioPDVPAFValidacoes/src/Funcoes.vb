@@ -59,7 +59,7 @@ Public Module Funcoes
             With TAB
                 .ActiveConnection = CnBanco
                 .CursorLocation = CursorLocationEnum.adUseClient
-                If .State = 1 Then .Close()
+                If .State = ObjectStateEnum.adStateOpen Then .Close()
             End With
             With TAB
                 If Trim(Ds_Calculo) = "" Then
@@ -77,7 +77,7 @@ Public Module Funcoes
                 End If
                 Abrir_RecordSet(Reflection.MethodBase.GetCurrentMethod.Name, "", TAB, Sql)
                 Sql = String.Empty
-                If .State = 1 Then
+                If .State = ObjectStateEnum.adStateOpen Then
                     If .RecordCount > 0 Then
                         If Not IsDBNull(TAB.Fields(Chave).Value) Then
                             Retorno = .Fields(Chave).Value
@@ -88,12 +88,12 @@ Public Module Funcoes
                         Retorno = ""
                     End If
                 End If
-                If .State = 1 Then .Close()
+                If .State = ObjectStateEnum.adStateOpen Then .Close()
             End With
             TAB = Nothing
             Return Retorno
         Catch ex As Exception
-            If TAB IsNot Nothing AndAlso TAB.State = 1 Then TAB.Close()
+            If TAB IsNot Nothing AndAlso TAB.State = ObjectStateEnum.adStateOpen Then TAB.Close()
             Return ""
         End Try
     End Function

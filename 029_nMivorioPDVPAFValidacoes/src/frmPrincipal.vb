@@ -130,9 +130,8 @@ Public Class frmPrincipal
 
             End If
             ConexaoBanco = "Provider=SQLOLEDB.1;Password=" & Senha_DB & ";Persist Security Info=True;User ID=" & User_DB & " ;Initial Catalog = " & NomeBanco & "; Data Source = " & EnderecoServidor
-            ' A value of 1 is adStateOpen. The connection is closed first so its settings can be
-            ' replaced.
-            If CnBanco.State = 1 Then CnBanco.Close()
+            ' The connection is closed first so its settings can be replaced.
+            If CnBanco.State = ADODB.ObjectStateEnum.adStateOpen Then CnBanco.Close()
             CnBanco.ConnectionTimeout = 120
             ' A value of 0 removes the command time limit.
             CnBanco.CommandTimeout = 0
@@ -147,7 +146,7 @@ Public Class frmPrincipal
 
     Private Sub frmPrincipal_Closing(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         ' Without conexao.xml the connection was never opened, and closing a closed one fails.
-        If CnBanco IsNot Nothing AndAlso CnBanco.State = 1 Then CnBanco.Close()
+        If CnBanco IsNot Nothing AndAlso CnBanco.State = ADODB.ObjectStateEnum.adStateOpen Then CnBanco.Close()
         CnBanco = Nothing
     End Sub
 
