@@ -8,7 +8,7 @@ Public Module Funcoes
                                 ByRef Tabela As ADODB.Recordset,
                                 ByVal SqlPesq As String)
         Try
-            If SqlPesq.ToUpper.ToUpper.IndexOf(" JOIN ") < 0 Then
+            If SqlPesq.ToUpper.IndexOf(" JOIN ") < 0 Then
                 SqlPesq = Replace(SqlPesq, " WHERE ", " WITH (NOLOCK) WHERE ", 1)
             End If
     Entra_De_Novo:

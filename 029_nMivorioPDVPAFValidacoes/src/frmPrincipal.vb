@@ -28,7 +28,7 @@ Public Class frmPrincipal
             Dim valor_linha() As String
 
             For Each arqline In arqconfECF
-                valor_linha = Split(arqline.ToString, ":")
+                valor_linha = Split(arqline, ":")
 
                 ' Only the first line whose key before the colon is "Serie ECF Conectada" is used.
                 ' If no line matches, the serial stays empty.
@@ -92,7 +92,7 @@ Public Class frmPrincipal
 
         If System.IO.File.Exists(My.Application.Info.DirectoryPath & "\configuracao_inicial.xml") Then
             Dim ArquivoXML_Conf_Inicial = My.Application.Info.DirectoryPath & "\configuracao_inicial.xml"
-            Doc_XML.Load(ArquivoXML_Conf_Inicial.ToString)
+            Doc_XML.Load(ArquivoXML_Conf_Inicial)
             Dim nodosf = Doc_XML.SelectSingleNode("/config_padrao")
             If Not (nodosf Is Nothing) Then
                 ' The first two children of config_padrao are read as company and branch, in that
@@ -122,10 +122,10 @@ Public Class frmPrincipal
                 ' Each pass reads the same children 0 to 3: server, database, user and password.
                 ' The node needs at least four children.
                 For no2 As Integer = 0 To node.ChildNodes.Count - 1
-                    EnderecoServidor = node.ChildNodes.Item(0).InnerText.ToString
-                    NomeBanco = node.ChildNodes.Item(1).InnerText.ToString
-                    User_DB = node.ChildNodes.Item(2).InnerText.ToString
-                    Senha_DB = Criptografia.clsCrypto(node.ChildNodes.Item(3).InnerText.ToString, False)
+                    EnderecoServidor = node.ChildNodes.Item(0).InnerText
+                    NomeBanco = node.ChildNodes.Item(1).InnerText
+                    User_DB = node.ChildNodes.Item(2).InnerText
+                    Senha_DB = Criptografia.clsCrypto(node.ChildNodes.Item(3).InnerText, False)
                 Next
 
             End If
