@@ -71,15 +71,15 @@ Public Class frmPrincipal
 #Region "Metodos"
     Private Sub MontarMensagem(dadosConexao As jalneMex.Conexao, numeroFabricacao As String)
         Dim pendencias As New jalneMex.ValidacaoPendencias(dadosConexao)
-        Dim possuiMensagemEstoque As String = pendencias.MensagemEstoque
-        Dim possuiMensagemZ As String = pendencias.MensagemReducaoZ(numeroFabricacao)
+        Dim mensagemEstoque As String = pendencias.MensagemEstoque
+        Dim mensagemReducaoZ As String = pendencias.MensagemReducaoZ(numeroFabricacao)
 
-        lblMensagem.Text = $"{Trim(possuiMensagemZ)}{vbNewLine}{vbNewLine}{vbNewLine}{Trim(possuiMensagemEstoque)}"
+        lblMensagem.Text = $"{Trim(mensagemReducaoZ)}{vbNewLine}{vbNewLine}{vbNewLine}{Trim(mensagemEstoque)}"
 
         ' When both messages are blank the application exits from inside Load, so the window never
         ' stays on screen.
-        If String.IsNullOrWhiteSpace(possuiMensagemZ) AndAlso
-            String.IsNullOrWhiteSpace(possuiMensagemEstoque) Then
+        If String.IsNullOrWhiteSpace(mensagemReducaoZ) AndAlso
+            String.IsNullOrWhiteSpace(mensagemEstoque) Then
 
             Application.Exit()
             Exit Sub
