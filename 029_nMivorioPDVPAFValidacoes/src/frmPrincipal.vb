@@ -93,19 +93,19 @@ Public Class frmPrincipal
         If System.IO.File.Exists(My.Application.Info.DirectoryPath & "\configuracao_inicial.xml") Then
             Dim ArquivoXML_Conf_Inicial = My.Application.Info.DirectoryPath & "\configuracao_inicial.xml"
             Doc_XML.Load(ArquivoXML_Conf_Inicial)
-            Dim nodosf = Doc_XML.SelectSingleNode("/config_padrao")
-            If Not (nodosf Is Nothing) Then
+            Dim nodoConfigPadrao = Doc_XML.SelectSingleNode("/config_padrao")
+            If Not (nodoConfigPadrao Is Nothing) Then
                 ' The first two children of config_padrao are read as company and branch, in that
                 ' order.
-                CodEmpresa = nodosf.ChildNodes.Item(0).InnerText
-                CodFilial = nodosf.ChildNodes.Item(1).InnerText
+                CodEmpresa = nodoConfigPadrao.ChildNodes.Item(0).InnerText
+                CodFilial = nodoConfigPadrao.ChildNodes.Item(1).InnerText
             Else
                 CodEmpresa = 1
                 CodFilial = 1
             End If
-            Dim nodosp = Doc_XML.SelectSingleNode("/config/UConexao")
-            If Not (nodosp Is Nothing) Then
-                UConexao = nodosp.ChildNodes.Item(0).InnerText
+            Dim nodoUConexao = Doc_XML.SelectSingleNode("/config/UConexao")
+            If Not (nodoUConexao Is Nothing) Then
+                UConexao = nodoUConexao.ChildNodes.Item(0).InnerText
             End If
         End If
 
