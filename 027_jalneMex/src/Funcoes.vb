@@ -112,7 +112,7 @@ Public Module Funcoes
     ''' Name of a function key for SendKeys: 112 to 123 give F1 to F12, Esc gives ESC.
     ''' </summary>
     Public Function Busca_Descricao_Tecla(ByVal Cd_Tecla As Integer) As String
-        If Cd_Tecla >= 112 AndAlso Cd_Tecla <= 123 Then Return "F" & (Cd_Tecla - 111)
+        If Cd_Tecla >= Keys.F1 AndAlso Cd_Tecla <= Keys.F12 Then Return "F" & (Cd_Tecla - 111)
         If Cd_Tecla = Keys.Escape Then Return "ESC"
         Return ""
     End Function
