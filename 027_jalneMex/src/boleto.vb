@@ -42,8 +42,7 @@ Partial Public Class boleto
 
     Public Function GetEmbeddedResourceNames() As String()
         ' Lists the resources of the assembly that contains this code, not the calling assembly.
-        Dim names() As String = System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceNames()
-        Return names
+        Return System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceNames()
     End Function
 
     Public Sub ShowResourceNames()
