@@ -7,7 +7,7 @@ Partial Public Class frm_ContasPagar_DDA
 
 
             If fdb_DestinoArquivo.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
-                txt_Caminho_Arquivo.Text = fdb_DestinoArquivo.SelectedPath.ToString
+                txt_Caminho_Arquivo.Text = fdb_DestinoArquivo.SelectedPath
             End If
 
         Catch ex As Exception
