@@ -92,7 +92,7 @@ Partial Public Class frm_ContasPagar_DDA
 
         Catch
 
-            Dim cc As MsgBoxResult = MsgBox(Err.Description)
+            MsgBox(Err.Description)
 
         End Try
 
@@ -130,7 +130,7 @@ Partial Public Class frm_ContasPagar_DDA
 
                 ' Any other code, including an empty lookup result, is reported as not exportable.
                 Case Else
-                    Dim cc As MsgBoxResult = MsgBox("Opção selecionada não passível de exportação de dados.",
+                    MsgBox("Opção selecionada não passível de exportação de dados.",
                                                     vbInformation + vbOKOnly, My.Application.Info.Title)
                     Exit Sub
             End Select
