@@ -104,7 +104,6 @@ Partial Public Class frm_ContasPagar_DDA
             ''Tipo de bancos
 
             Dim Cod_banco As String
-            Dim Cod_bancoNum As String
 
 
             ' A blank or non-numeric account stops here, before its text is joined into the lookup
@@ -114,13 +113,12 @@ Partial Public Class frm_ContasPagar_DDA
                 Exit Sub
             Else
                 Cod_banco = Busca_Campo_Tabela("Contas_Receber", "Cod_Banco", "Bancos", "Codigo_Banco = " & txt_Conta_Corrente.Text, "")
-                Cod_bancoNum = Cod_banco
             End If
 
 
             ' The bank code is looked up as text and compared with numeric cases. Code 1 is
             ' accepted but exports nothing and shows no message.
-            Select Case Cod_bancoNum
+            Select Case Cod_banco
 
                 Case 1
 
