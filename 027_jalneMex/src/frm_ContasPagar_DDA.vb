@@ -141,7 +141,7 @@ Partial Public Class frm_ContasPagar_DDA
 
     Private Sub TreeView_DoubleClick(sender As Object, e As System.EventArgs) Handles TreeView.DoubleClick
 
-        Dim pathf() As String
+        Dim Partes() As String
         Dim Caminho As String
 
         ' Only entries whose text begins with the 16-character prefix "Navega para....:" open
@@ -154,11 +154,11 @@ Partial Public Class frm_ContasPagar_DDA
             Exit Sub
         End If
 
-        pathf = Split(TreeView.SelectedNode.Text, "Navega para....:")
+        Partes = Split(TreeView.SelectedNode.Text, "Navega para....:")
 
         ' The second piece of the split is the folder path that follows the prefix; Process.Start
         ' then opens it through the shell.
-        Caminho = pathf(1)
+        Caminho = Partes(1)
 
         Process.Start(Caminho)
 
