@@ -84,7 +84,7 @@ Module Procedures
 
             If Codigo = System.Windows.Forms.Keys.Back Then '8
                 Return Codigo
-            ElseIf Codigo = 27 Then
+            ElseIf Codigo = System.Windows.Forms.Keys.Escape Then
                 Return Codigo
             End If
 
