@@ -62,13 +62,13 @@ Public Class frm_Login_Configuracao
     Private Sub frm_Login_Configuracao_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
         Try
             Dim KeyAscii As Integer = Asc(e.KeyChar)
-            ' Esc (27) closes the form. KeyPreview is on, so the form sees the key before the
+            ' Esc closes the form. KeyPreview is on, so the form sees the key before the
             ' focused text box.
-            If KeyAscii = 27 Then
+            If KeyAscii = Keys.Escape Then
                 Call Me.Close()
             Else
-                If KeyAscii = 13 Then
-                    ' Enter (13) is marked handled so the text boxes don't act on it.
+                If KeyAscii = Keys.Enter Then
+                    ' Enter is marked handled so the text boxes don't act on it.
                     e.Handled = True
                 End If
             End If
