@@ -1,7 +1,7 @@
 Imports dalroLor
 
 ''' <summary>
-''' Issue 99, group 2: the ECF audit's daily cash entry of a sale's services, posted on a schema of this test in the
+''' The ECF audit's daily cash entry of a sale's services, posted on a schema of this test in the
 ''' PostgreSQL test database (SQL Server's dialect translated: NOLOCK, DBO., @@IDENTITY), and the market
 ''' evaluation's competitor and margin labels when a price or the average cost goes back to zero.
 ''' </summary>

@@ -3,7 +3,7 @@ Imports System.Reflection
 Imports dalroLor
 
 ''' <summary>
-''' Group G1 (invoicing): the dynamic invoicing screen as a user drives it. Its Load, look-up
+''' Invoicing: the dynamic invoicing screen as a user drives it. Its Load, look-up
 ''' fields, search and toolbar name frm_Principal (status bar, error icons, search screens), which
 ''' Mono can't load, so the screen is driven through the handlers that run here: the status filters,
 ''' the number field's key filter, the grid painted from the notes read from the database and the

@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports dalroLor
 
 ''' <summary>
-''' Group G2 (other notes / fiscal): the NF-e reference screen of the other notes as a user drives it.
+''' Other notes / fiscal: the NF-e reference screen of the other notes as a user drives it.
 ''' Its Shown (toolbar images, hints) and the field checks' error icons name frm_Principal, and the
 ''' item and note screens' Load, toolbar and look-ups name frm_Principal and frm_Outras_Notas, which
 ''' Mono can't load; here the screen is loaded for a note, references the NF-e picked from the search

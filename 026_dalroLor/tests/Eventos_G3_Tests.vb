@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports dalroLor
 
 ''' <summary>
-''' Group G3 (imports and purchasing): the import declaration screen as a user fills it. The main
+''' Imports and purchasing: the import declaration screen as a user fills it. The main
 ''' window stands without its WPF login (Tela_Teste.Principal_Sem_Login), whose ErrorProvider the
 ''' handlers mark. Novo opens a blank declaration, the supplier and carrier
 ''' fields are looked up in the database, code fields take digits only, the transport way and import

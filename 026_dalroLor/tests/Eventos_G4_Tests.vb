@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports dalroLor
 
 ''' <summary>
-''' Group G4 (sales, orders, service orders): the grouped invoicing screen as a user drives it. Its
+''' Sales, orders, service orders: the grouped invoicing screen as a user drives it. Its
 ''' Load, look-up fields, searches and prints name frm_Principal (status bar, error icons, search and
 ''' report screens), which Mono can't load, so the screen is driven through the handlers that run
 ''' here: the vendor field's key filter, the document range, and the select/clear-all menus over the

@@ -3,7 +3,7 @@ Imports System.Reflection
 Imports dalroLor
 
 ''' <summary>
-''' Group G5 (finance) screens as a user types in them. Every G5 handler that reaches the database
+''' Finance screens as a user types in them. Every finance handler that reaches the database
 ''' ends by setting or clearing the field's error icon on frm_Principal.ErrorProvider (Load, the
 ''' toolbar and the look-up Validating alike); on Mono building that default frm_Principal fails and
 ''' its error report (Trata_Erros, Loading_Fim) asks for frm_Principal again until the stack

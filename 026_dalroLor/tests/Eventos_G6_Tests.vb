@@ -4,7 +4,7 @@ Imports System.Reflection
 Imports dalroLor
 
 ''' <summary>
-''' Group G6 (registrations and tax tables): the entity search as a user drives it (its field list, its
+''' Registrations and tax tables: the entity search as a user drives it (its field list, its
 ''' text filter and the legend colours of the rows read from the database), the save check of a
 ''' branch's e-Doc settings, and, with the main window standing without its login
 ''' (Tela_Teste.Principal_Sem_Login), the period field of the company's integration settings.

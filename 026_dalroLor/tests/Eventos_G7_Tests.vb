@@ -2,8 +2,8 @@ Imports System.Reflection
 Imports dalroLor
 
 ''' <summary>
-''' Group G7 (stock, management panel, pending lists): the pending quotes screen as a user drives
-''' it. The other G7 handlers (Load, look-up Validating, Novo/Salvar/Pesquisar, the searches) name
+''' Stock, management panel, pending lists: the pending quotes screen as a user drives
+''' it. The other handlers of those screens (Load, look-up Validating, Novo/Salvar/Pesquisar, the searches) name
 ''' frm_Principal (status bar, error icons, period) or another default instance, which Mono can't
 ''' load, so the screen's item discount check, its filter keys and Sair are what run here, on items
 ''' read from the database.

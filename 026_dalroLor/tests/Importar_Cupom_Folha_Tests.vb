@@ -4,8 +4,8 @@ Imports System.Text.RegularExpressions
 Imports dalroLor
 
 ''' <summary>
-''' Issue 71, group 2 (the import screens of receipts, payroll and stock counts, the lot split and the login
-''' settings): the login settings a user saves (connection, updater, zoom, multiple connection) come back when
+''' The import screens of receipts, payroll and stock counts, the lot split and the login
+''' settings: the login settings a user saves (connection, updater, zoom, multiple connection) come back when
 ''' the screen is opened again; the lot split sets a quantity above the lot's stock back to zero and takes
 ''' a cleared quantity as zero, with the informed total following each edit; and the payroll file's lines go
 ''' into the import table each with its own summary, on the program's connection to a schema of this test

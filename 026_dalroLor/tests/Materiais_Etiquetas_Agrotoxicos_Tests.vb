@@ -4,7 +4,7 @@ Imports System.Reflection
 Imports dalroLor
 
 ''' <summary>
-''' The material screens of group 3 as a user drives them: the aggregates of a material (renumbering the
+''' Material screens as a user drives them: the aggregates of a material (renumbering the
 ''' items) and the label screen (its code range, the order look-up, the collector import and the labels of
 ''' an entry invoice), against a schema of this test in the PostgreSQL test database
 ''' (SQL Server's dialect translated: DBO., WITH (NOLOCK)). Each message box is answered by

@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports dalroLor
 
 ''' <summary>
-''' Faults of issue 77 carried to other screens, driven against a schema of this test in the PostgreSQL test database
+''' The invoice screen's look-up of a client's ledger account, driven against a schema of this test in the PostgreSQL test database
 ''' (SQL Server's dialect translated: DBO., WITH (NOLOCK)).
 ''' </summary>
 Public Class Notas_Faturamento_Conta_Contabil_Tests
