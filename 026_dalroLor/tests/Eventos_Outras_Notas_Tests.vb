@@ -8,7 +8,7 @@ Imports dalroLor
 ''' Mono can't load; here the screen is loaded for a note, references the NF-e picked from the search
 ''' grid and the one typed by hand, and refuses the same key twice, all through the database.
 ''' </summary>
-Public Class Eventos_G2_Tests
+Public Class Eventos_Outras_Notas_Tests
 
     Private Shared Function Referencias(Nota As Integer) As List(Of String)
         Dim Chaves As New List(Of String)

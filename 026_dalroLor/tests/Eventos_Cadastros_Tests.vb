@@ -9,7 +9,7 @@ Imports dalroLor
 ''' branch's e-Doc settings, and, with the main window standing without its login
 ''' (Tela_Teste.Principal_Sem_Login), the period field of the company's integration settings.
 ''' </summary>
-Public Class Eventos_G6_Tests
+Public Class Eventos_Cadastros_Tests
 
     <Fact>
     Public Sub Pesquisa_de_entidades_troca_campo_filtra_texto_e_pinta_linhas_pela_legenda()

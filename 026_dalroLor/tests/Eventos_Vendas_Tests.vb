@@ -8,7 +8,7 @@ Imports dalroLor
 ''' here: the vendor field's key filter, the document range, and the select/clear-all menus over the
 ''' orders and invoices read from the database.
 ''' </summary>
-Public Class Eventos_G4_Tests
+Public Class Eventos_Vendas_Tests
 
     Private Shared Function Menu(Tela As Form, Nome As String) As ToolStripItem
         Return CType(Tela.GetType().GetProperty(Nome, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Tela), ToolStripItem)

@@ -9,7 +9,7 @@ Imports dalroLor
 ''' form open the AFRMM and acquirer fields, and values are checked. Salvar/Pesquisar can't run here:
 ''' the view model's insert reads SQL Server's SCOPE_IDENTITY, and the search is a modal screen.
 ''' </summary>
-Public Class Eventos_G3_Tests
+Public Class Eventos_Importacao_Compras_Tests
 
     <Fact>
     Public Sub Declaracao_de_importacao_busca_fornecedor_e_transportador_no_banco_e_abre_campos_pela_via_e_forma()

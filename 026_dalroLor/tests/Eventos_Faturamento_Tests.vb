@@ -9,7 +9,7 @@ Imports dalroLor
 ''' the number field's key filter, the grid painted from the notes read from the database and the
 ''' validation failure a user opens from a row.
 ''' </summary>
-Public Class Eventos_G1_Tests
+Public Class Eventos_Faturamento_Tests
 
     <Fact>
     Public Sub Notas_dinamicas_filtram_status_pintam_notas_do_banco_e_mostram_a_falha()

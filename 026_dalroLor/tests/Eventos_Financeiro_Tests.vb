@@ -11,7 +11,7 @@ Imports dalroLor
 ''' filters and value format of the settlement's title search, the period panels of the financial
 ''' reports and the due-date picker of the receivable's instalments.
 ''' </summary>
-Public Class Eventos_G5_Tests
+Public Class Eventos_Financeiro_Tests
 
     Private Shared Function Tecla(Campo As Control, Caractere As Char) As Char
         Dim Args As New KeyPressEventArgs(Caractere)

@@ -8,7 +8,7 @@ Imports dalroLor
 ''' load, so the screen's item discount check, its filter keys and Sair are what run here, on items
 ''' read from the database.
 ''' </summary>
-Public Class Eventos_G7_Tests
+Public Class Eventos_Estoque_Pendencias_Tests
 
     <Fact>
     Public Sub Orcamentos_pendentes_filtra_teclas_mostra_descontos_dos_itens_e_sai()
